@@ -1,0 +1,10 @@
+''' <summary>
+''' Tool strip renderer painting with the AFTColorTableXP color table.
+''' </summary>
+Public Class AFTToolstripRendererXP
+    Inherits ToolStripProfessionalRenderer
+
+    Public Sub New()
+        MyBase.New(New AFTColorTableXP)
+    End Sub
+End Class

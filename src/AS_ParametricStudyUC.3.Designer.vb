@@ -1,0 +1,4 @@
+Partial Class AS_ParametricStudyUC
+    Inherits System.Windows.Forms.UserControl
+
+End Class

@@ -1,0 +1,27 @@
+Partial Class ControlValve_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
+    Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
+    Public WithEvents BTN_Constraints As System.Windows.Forms.Button
+    Public WithEvents LBL_CVList As System.Windows.Forms.Label
+    Public WithEvents LBL_Constraints As System.Windows.Forms.Label
+    Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
+    Public WithEvents BTN_ClearText As System.Windows.Forms.Button
+    Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
+    Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Notes As RENVEVIATabPage
+    Public WithEvents LST_Undefined As RENVEVIAListBox
+    Public WithEvents LBL_Undefined As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Status As RENVEVIATabPage
+    Public WithEvents TAB_Specs As RENVEVIATab
+    Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
+    Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
+    Public WithEvents LBL_SameAs As System.Windows.Forms.Label
+    Public WithEvents LBL_Name As System.Windows.Forms.Label
+    Public WithEvents LBL_CustomList As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,49 @@
+Partial Class DBCreate_Cost_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents BTN_DeleteJctCost As System.Windows.Forms.Button
+    Public WithEvents GRD_JctCosts As CodeBase.DradaVan
+    Public WithEvents LBL_CurrentJunction As System.Windows.Forms.Label
+    Public WithEvents LBL_JctList As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Junctions As CodeBase.RENVEVIATabPage
+    Public WithEvents BTN_ExpandTree_FittingsLosses As System.Windows.Forms.Button
+    Public WithEvents BTN_CollapseTree_FittingsLosses As System.Windows.Forms.Button
+    Public WithEvents BTN_ExpandNode_FittingsLosses As System.Windows.Forms.Button
+    Public WithEvents BTN_DeleteAddLossCost As System.Windows.Forms.Button
+    Public WithEvents BTN_NewAddLossCost As System.Windows.Forms.Button
+    Public WithEvents LBL_Abbreviations_Miller As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_Crane As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_Degrees As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_AreaRatio As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_PctOpen As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_Diameter As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_Abbreviations As System.Windows.Forms.Label
+    Public WithEvents FRM_ValveDef As System.Windows.Forms.GroupBox
+    Public WithEvents GRD_AddLossCosts As CodeBase.DradaVan
+    Public WithEvents LBL_CurrentAddLoss As System.Windows.Forms.Label
+    Public WithEvents LBL_AddLossList As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Public WithEvents TAB_FittingsAndLosses As CodeBase.RENVEVIATabPage
+    Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Flanges As CodeBase.RENVEVIATabPage
+    Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Insulation As CodeBase.RENVEVIATabPage
+    Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Operational As CodeBase.RENVEVIATabPage
+    Public WithEvents BTN_GetNominalID As Windows.Forms.Button
+    Public WithEvents BTN_ScaleMultiplier As Windows.Forms.Button
+    Public WithEvents BTN_RenameScaleTable As Windows.Forms.Button
+    Public WithEvents BTN_DeleteScaleTable As Windows.Forms.Button
+    Public WithEvents CMB_ScaleTableUnits As CodeBase.SelteVel
+    Public WithEvents BTN_AddScaleTable As Windows.Forms.Button
+    Public WithEvents GRD_ScaleTable As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_Tables As Windows.Forms.Label
+    Public WithEvents LBL_OptionalColor As Windows.Forms.Label
+    Public WithEvents LBL_TableUnits As Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_7 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Tables As CodeBase.RENVEVIATabPage
+    Public WithEvents BTN_Copy As Windows.Forms.Button
+    Public WithEvents BTN_File As Windows.Forms.Button
+    Public WithEvents BTN_ExpandTree_Summary As Windows.Forms.Button
+End Class

@@ -1,0 +1,62 @@
+Partial Class Graph_UC
+    Inherits System.Windows.Forms.UserControl
+
+
+    Friend WithEvents tb_gr_RemoveFromPFATable As RENVEVIABarButtonItem
+    Friend WithEvents cmData As RENVEVIABarSubItem
+    Friend WithEvents tb_gr_FindMaximum As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FindMinimum As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_CopyPoint As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_CopySeries As RENVEVIABarButtonItem
+    Friend WithEvents cmTimeLabel As RENVEVIABarSubItem
+    Friend WithEvents cmPFA As RENVEVIABarSubItem
+    Friend WithEvents cmJunction As RENVEVIABarSubItem
+    Friend WithEvents tb_gr_RemoveJunctionLabel As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_timeUnits As RENVEVIABarSubItem
+    Friend WithEvents tb_gr_Series As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FormatDetail As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_showhide As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_AddNewTab As RENVEVIABarButtonItem
+    Friend WithEvents tbtest As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_ShowHeader As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_TimeReset As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_GenerationDetails As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_ExportExcel As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_timeFontSize As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_TimeDecimals As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_TimeDecimalPlaces As RENVEVIABarButtonItem
+    Friend WithEvents cmCopyDatasi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents cmGraphsi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents cmGraphObjectsi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents cmAnnotsi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents cmFormatsi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents cmDatasi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents cmTimeLabelsi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents cmPFAsi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents cmJunctionsi As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pnlLegendPop As System.Windows.Forms.Panel
+    Friend WithEvents btnResetDefaultsLegend As System.Windows.Forms.Button
+    Friend WithEvents btnLegendOrientation As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents chkShowCheckBoxes As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShowLegend As System.Windows.Forms.CheckBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents pnlTextScale As System.Windows.Forms.Panel
+    Friend WithEvents btnResetDefaultsText As System.Windows.Forms.Button
+    Friend WithEvents pnlFontSizeLegend As System.Windows.Forms.Panel
+    Friend WithEvents pnlFontSizeTextScale As System.Windows.Forms.Panel
+    Friend WithEvents pnlTimeOptions As System.Windows.Forms.Panel
+    Friend WithEvents pnlFontSizeTime As System.Windows.Forms.Panel
+    Friend WithEvents btnResetDefaultTime As System.Windows.Forms.Button
+    Friend WithEvents chkShowTime As System.Windows.Forms.CheckBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents tt_graph As System.Windows.Forms.ToolTip
+    Friend WithEvents TimerRightMouseDown As System.Windows.Forms.Timer
+    Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
+    Friend WithEvents lstError As System.Windows.Forms.TreeView
+    Friend WithEvents ilErrors As System.Windows.Forms.ImageList
+End Class

@@ -1,0 +1,51 @@
+Partial Class HeatExchanger_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents LBL_Material As System.Windows.Forms.Label
+    Public WithEvents LBL_Length As System.Windows.Forms.Label
+    Public WithEvents LBL_NumTubes As System.Windows.Forms.Label
+    Public WithEvents LBL_NumPasses As System.Windows.Forms.Label
+    Public WithEvents LBL_NumBlocked As System.Windows.Forms.Label
+    Public WithEvents LBL_ScaleFactor As System.Windows.Forms.Label
+    Public WithEvents LBL_ScalePercent As System.Windows.Forms.Label
+    Public WithEvents LBL_AddLoss As System.Windows.Forms.Label
+    Public WithEvents LBL_PerPass As System.Windows.Forms.Label
+    Public WithEvents LBL_Percent As System.Windows.Forms.Label
+    Public WithEvents FRM_TubeMaterial As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_FrictionDatabase_Unspecified As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_FrictionDatabase As AFTComboBox
+    Public WithEvents OPT_FrictionDatabase_Database As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_FrictionDatabase As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_FrictionType As AFTComboBox
+    Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
+    Public WithEvents CMB_FrictionUnits As SelteVel
+    Public WithEvents BTN_LoadDefaultFrictionDataSet As System.Windows.Forms.Button
+    Public WithEvents FRM_Friction As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
+    Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
+    Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents TXT_Check As System.Windows.Forms.TextBox
+    Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
+    Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
+    Public WithEvents TAB_Curve_LossMultipliers As AFTTabPage
+    Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
+    Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
+    Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
+    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
+    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
+    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents LBL_Loss As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
+    Public WithEvents TAB_LossModel As AFTTabPage
+    Public WithEvents CHK_HeatTransferSecondary As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_HeatTransferSecondary As AFTComboBox
+    Public WithEvents TXT_Thermal_ControlledOutletTemperature As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ThermalUnits_ControlledOutletTemperature As SelteVel
+    Public WithEvents CMB_ThermalUnits_HeatTransferArea As SelteVel
+    Public WithEvents TXT_Thermal_HeatTransferArea As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ThermalUnits_HeatFlowIn As SelteVel
+End Class

@@ -1,0 +1,395 @@
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart11()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MDI_Form))
+        Me.IMGToolBox25.Id = 148
+        Me.IMGToolBox25.Image = Nothing
+        Me.IMGToolBox25.Name = "IMGToolBox25"
+        Me.IMGToolBox25.Text = "IMGToolBox25"
+        Me.IMGToolBox25.UserData = Nothing
+        Me.IMGToolBox30.Caption = "IMGToolBox30"
+        Me.IMGToolBox30.Delimiter = False
+        Me.IMGToolBox30.Id = 149
+        Me.IMGToolBox30.Image = Nothing
+        Me.IMGToolBox30.Name = "IMGToolBox30"
+        Me.IMGToolBox30.Text = "IMGToolBox30"
+        Me.IMGToolBox30.UserData = Nothing
+        Me.IMGToolBox28.Caption = "IMGToolBox28"
+        Me.IMGToolBox28.Delimiter = False
+        Me.IMGToolBox28.Id = 150
+        Me.IMGToolBox28.Image = Nothing
+        Me.IMGToolBox28.Name = "IMGToolBox28"
+        Me.IMGToolBox28.Text = "IMGToolBox28"
+        Me.IMGToolBox28.UserData = Nothing
+        Me.IMGToolBox24.Caption = "IMGToolBox24"
+        Me.IMGToolBox24.Delimiter = False
+        Me.IMGToolBox24.Id = 151
+        Me.IMGToolBox24.Image = Nothing
+        Me.IMGToolBox24.Name = "IMGToolBox24"
+        Me.IMGToolBox24.Text = "IMGToolBox24"
+        Me.IMGToolBox24.UserData = Nothing
+        Me.IMGToolBox29.Caption = "IMGToolBox29"
+        Me.IMGToolBox29.Delimiter = False
+        Me.IMGToolBox29.Id = 152
+        Me.IMGToolBox29.Image = Nothing
+        Me.IMGToolBox29.Name = "IMGToolBox29"
+        Me.IMGToolBox29.Text = "IMGToolBox29"
+        Me.IMGToolBox29.UserData = Nothing
+        Me.IMGToolBox18.Caption = "IMGToolBox18"
+        Me.IMGToolBox18.Delimiter = False
+        Me.IMGToolBox18.Id = 153
+        Me.IMGToolBox18.Image = Nothing
+        Me.IMGToolBox18.Name = "IMGToolBox18"
+        Me.IMGToolBox18.Text = "IMGToolBox18"
+        Me.IMGToolBox18.UserData = Nothing
+        Me.IMGToolBox23.Caption = "IMGToolBox23"
+        Me.IMGToolBox23.Delimiter = False
+        Me.IMGToolBox23.Id = 154
+        Me.IMGToolBox23.Image = Nothing
+        Me.IMGToolBox23.Name = "IMGToolBox23"
+        Me.IMGToolBox23.Text = "IMGToolBox23"
+        Me.IMGToolBox23.UserData = Nothing
+        Me.IMGToolBox19.Caption = "IMGToolBox19"
+        Me.IMGToolBox19.Delimiter = False
+        Me.IMGToolBox19.Id = 155
+        Me.IMGToolBox19.Image = Nothing
+        Me.IMGToolBox19.Name = "IMGToolBox19"
+        Me.IMGToolBox19.Text = "IMGToolBox19"
+        Me.IMGToolBox19.UserData = Nothing
+        Me.IMGToolBox17.Caption = "IMGToolBox17"
+        Me.IMGToolBox17.Delimiter = False
+        Me.IMGToolBox17.Id = 156
+        Me.IMGToolBox17.Image = Nothing
+        Me.IMGToolBox17.Name = "IMGToolBox17"
+        Me.IMGToolBox17.Text = "IMGToolBox17"
+        Me.IMGToolBox17.UserData = Nothing
+        Me.IMGToolBox22.Caption = "IMGToolBox22"
+        Me.IMGToolBox22.Delimiter = False
+        Me.IMGToolBox22.Id = 157
+        Me.IMGToolBox22.Image = Nothing
+        Me.IMGToolBox22.Name = "IMGToolBox22"
+        Me.IMGToolBox22.Text = "IMGToolBox22"
+        Me.IMGToolBox22.UserData = Nothing
+        Me.IMGToolBox20.Caption = "IMGToolBox20"
+        Me.IMGToolBox20.Delimiter = False
+        Me.IMGToolBox20.Id = 158
+        Me.IMGToolBox20.Image = Nothing
+        Me.IMGToolBox20.Name = "IMGToolBox20"
+        Me.IMGToolBox20.Text = "IMGToolBox20"
+        Me.IMGToolBox20.UserData = Nothing
+        Me.toolboxAnnotation.Caption = "Annotation Tool"
+        Me.toolboxAnnotation.Delimiter = False
+        Me.toolboxAnnotation.Id = 159
+        Me.toolboxAnnotation.Image = My.Resources.Resources.toolboxAnnotation
+        Me.toolboxAnnotation.ImageOptions.Image = My.Resources.Resources.toolboxAnnotation
+        Me.toolboxAnnotation.Name = "toolboxAnnotation"
+        Me.toolboxAnnotation.Text = "Annotation Tool"
+        Me.toolboxAnnotation.UserData = Nothing
+        Me.IMGToolBox21.Caption = "IMGToolBox21"
+        Me.IMGToolBox21.Delimiter = False
+        Me.IMGToolBox21.Id = 160
+        Me.IMGToolBox21.Image = Nothing
+        Me.IMGToolBox21.Name = "IMGToolBox21"
+        Me.IMGToolBox21.Text = "IMGToolBox21"
+        Me.IMGToolBox21.UserData = Nothing
+        Me.ToolBoxZoom.Caption = "Zoom Tool"
+        Me.ToolBoxZoom.Delimiter = False
+        Me.ToolBoxZoom.Id = 161
+        Me.ToolBoxZoom.Image = My.Resources.Resources.toolboxZoom
+        Me.ToolBoxZoom.ImageOptions.Image = My.Resources.Resources.toolboxZoom
+        Me.ToolBoxZoom.Name = "ToolBoxZoom"
+        Me.ToolBoxZoom.Text = "Zoom Tool"
+        Me.ToolBoxZoom.UserData = Nothing
+        Me.ToolboxSelection.Caption = "Selection Drawing Tool"
+        Me.ToolboxSelection.Delimiter = False
+        Me.ToolboxSelection.Id = 162
+        Me.ToolboxSelection.Image = My.Resources.Resources.toolboxSelect
+        Me.ToolboxSelection.ImageOptions.Image = My.Resources.Resources.toolboxSelect
+        Me.ToolboxSelection.Name = "ToolboxSelection"
+        Me.ToolboxSelection.Text = "Selection Drawing Tool"
+        Me.ToolboxSelection.UserData = Nothing
+        Me.TB_ZOOMHEADER_VR.Caption = "Zoom:"
+        Me.TB_ZOOMHEADER_VR.Delimiter = False
+        Me.TB_ZOOMHEADER_VR.Id = 163
+        Me.TB_ZOOMHEADER_VR.Image = Nothing
+        Me.TB_ZOOMHEADER_VR.Name = "TB_ZOOMHEADER_VR"
+        Me.TB_ZOOMHEADER_VR.Text = "Zoom:"
+        Me.TB_ZOOMHEADER_VR.UserData = Nothing
+        Me.tb_VR_ZoomIn.Caption = "Zoom &In"
+        Me.tb_VR_ZoomIn.Delimiter = False
+        Me.tb_VR_ZoomIn.Id = 164
+        Me.tb_VR_ZoomIn.Image = My.Resources.Resources.ti_tb_VR_ZoomIn
+        Me.tb_VR_ZoomIn.ImageOptions.Image = My.Resources.Resources.ti_tb_VR_ZoomIn
+        Me.tb_VR_ZoomIn.Name = "tb_VR_ZoomIn"
+        Me.tb_VR_ZoomIn.Text = "Zoom &In"
+        Me.tb_VR_ZoomIn.UserData = Nothing
+        Me.ToolBoxPipe.Caption = "Pipe Drawing Tool"
+        Me.ToolBoxPipe.Delimiter = False
+        Me.ToolBoxPipe.Id = 165
+        Me.ToolBoxPipe.Image = My.Resources.Resources.toolboxDrawpipe
+        Me.ToolBoxPipe.ImageOptions.Image = My.Resources.Resources.toolboxDrawpipe
+        Me.ToolBoxPipe.Name = "ToolBoxPipe"
+        Me.ToolBoxPipe.Text = "Pipe Drawing Tool"
+        Me.ToolBoxPipe.UserData = Nothing
+        Me.TB_ZOOM100alt.Caption = "Zoom 100"
+        Me.TB_ZOOM100alt.Delimiter = False
+        Me.TB_ZOOM100alt.Id = 166
+        Me.TB_ZOOM100alt.Image = My.Resources.Resources.ti_TB_ZOOM100alt
+        Me.TB_ZOOM100alt.ImageOptions.Image = My.Resources.Resources.ti_TB_ZOOM100alt
+        Me.TB_ZOOM100alt.Name = "TB_ZOOM100alt"
+        Me.TB_ZOOM100alt.Text = "Zoom 100"
+        Me.TB_ZOOM100alt.UserData = Nothing
+        Me.AlternateIconsToolStripMenuItem.Delimiter = False
+        Me.AlternateIconsToolStripMenuItem.Id = 167
+        Me.AlternateIconsToolStripMenuItem.Image = Nothing
+        Me.AlternateIconsToolStripMenuItem.Name = "AlternateIconsToolStripMenuItem"
+        Me.AlternateIconsToolStripMenuItem.Text = ""
+        Me.AlternateIconsToolStripMenuItem.UserData = Nothing
+        Me.mnuAddRemoveButtons.Caption = "Add/Remove Buttons"
+        Me.mnuAddRemoveButtons.Delimiter = False
+        Me.mnuAddRemoveButtons.Id = 169
+        Me.mnuAddRemoveButtons.Image = Nothing
+        Me.mnuAddRemoveButtons.Name = "mnuAddRemoveButtons"
+        Me.mnuAddRemoveButtons.Text = "Add/Remove Buttons"
+        Me.mnuAddRemoveButtons.UserData = Nothing
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE.Caption = "Remove &One"
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE.Delimiter = False
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE.Id = 177
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE.Image = My.Resources.Resources.tl_SMArr_Segments_1671_PipeSegmentRemoveAll
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE.ImageOptions.Image = My.Resources.Resources.tl_SMArr_Segments_1671_PipeSegmentRemoveAll
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE.Name = "TB_ARRANGE_SEGMENTPIPE_REMOVE"
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE.Text = "Remove &One"
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE.UserData = Nothing
+        Me.tb_InputExpandTabs.Caption = "Expand Tabs"
+        Me.tb_InputExpandTabs.Delimiter = False
+        Me.tb_InputExpandTabs.Id = 179
+        Me.tb_InputExpandTabs.Image = Nothing
+        Me.tb_InputExpandTabs.Name = "tb_InputExpandTabs"
+        Me.tb_InputExpandTabs.Text = "Expand Tabs"
+        Me.tb_InputExpandTabs.UserData = Nothing
+        Me.mnuStyles.Caption = "Style"
+        Me.mnuStyles.Delimiter = False
+        Me.mnuStyles.Id = 180
+        Me.mnuStyles.Image = Nothing
+        Me.mnuStyles.Name = "mnuStyles"
+        Me.mnuStyles.Text = "Style"
+        Me.mnuStyles.UserData = Nothing
+        Me.tb_bug.Delimiter = False
+        Me.tb_bug.Id = 181
+        Me.tb_bug.Image = Nothing
+        Me.tb_bug.Name = "tb_bug"
+        Me.tb_bug.Text = ""
+        Me.tb_bug.UserData = Nothing
+        Me.SegmentTopRight.Delimiter = False
+        Me.SegmentTopRight.Id = 182
+        Me.SegmentTopRight.Image = Nothing
+        Me.SegmentTopRight.Name = "SegmentTopRight"
+        Me.SegmentTopRight.Text = ""
+        Me.SegmentTopRight.UserData = Nothing
+        Me.SegmentTopLeft.Delimiter = False
+        Me.SegmentTopLeft.Id = 183
+        Me.SegmentTopLeft.Image = Nothing
+        Me.SegmentTopLeft.Name = "SegmentTopLeft"
+        Me.SegmentTopLeft.Text = ""
+        Me.SegmentTopLeft.UserData = Nothing
+        Me.TB_WindowVert3.Caption = "T&hree Vertical Tabs"
+        Me.TB_WindowVert3.Delimiter = False
+        Me.TB_WindowVert3.Id = 184
+        Me.TB_WindowVert3.Image = My.Resources.Resources.ti_tbTabV2
+        Me.TB_WindowVert3.ImageOptions.Image = My.Resources.Resources.ti_tbTabV2
+        Me.TB_WindowVert3.Name = "TB_WindowVert3"
+        Me.TB_WindowVert3.Text = "T&hree Vertical Tabs"
+        Me.TB_WindowVert3.UserData = Nothing
+        Me.ToggleDockScenarioTab.Caption = "Dock Scenario Tab Left/Right"
+        Me.ToggleDockScenarioTab.Delimiter = False
+        Me.ToggleDockScenarioTab.Id = 185
+        Me.ToggleDockScenarioTab.Image = My.Resources.Resources.application_side_tree
+        Me.ToggleDockScenarioTab.ImageOptions.Image = My.Resources.Resources.application_side_tree
+        Me.ToggleDockScenarioTab.Name = "ToggleDockScenarioTab"
+        Me.ToggleDockScenarioTab.Text = "Dock Scenario Tab Left/Right"
+        Me.ToggleDockScenarioTab.UserData = Nothing
+        Me.TestCommand.Caption = "Test Command"
+        Me.TestCommand.Delimiter = False
+        Me.TestCommand.Id = 193
+        Me.TestCommand.Image = Nothing
+        Me.TestCommand.Name = "TestCommand"
+        Me.TestCommand.Text = "Test Command"
+        Me.TestCommand.UserData = Nothing
+        Me.tb_gr_LoadGroupLayout.Caption = "Load Folder Layout"
+        Me.tb_gr_LoadGroupLayout.Delimiter = False
+        Me.tb_gr_LoadGroupLayout.Id = 202
+        Me.tb_gr_LoadGroupLayout.Image = Nothing
+        Me.tb_gr_LoadGroupLayout.Name = "tb_gr_LoadGroupLayout"
+        Me.tb_gr_LoadGroupLayout.Text = "Load Folder Layout"
+        Me.tb_gr_LoadGroupLayout.UserData = Nothing
+        Me.C1Command1.Caption = "New Command"
+        Me.C1Command1.Delimiter = False
+        Me.C1Command1.Id = 203
+        Me.C1Command1.Image = Nothing
+        Me.C1Command1.Name = "C1Command1"
+        Me.C1Command1.Text = "New Command"
+        Me.C1Command1.UserData = Nothing
+        Me.tb_Analysis_NFPAConfig_Hide.Caption = "Hide"
+        Me.tb_Analysis_NFPAConfig_Hide.Delimiter = False
+        Me.tb_Analysis_NFPAConfig_Hide.Id = 205
+        Me.tb_Analysis_NFPAConfig_Hide.Image = Nothing
+        Me.tb_Analysis_NFPAConfig_Hide.Name = "tb_Analysis_NFPAConfig_Hide"
+        Me.tb_Analysis_NFPAConfig_Hide.Text = "Hide"
+        Me.tb_Analysis_NFPAConfig_Hide.UserData = Nothing
+        Me.tb_gr_KeepLayout.Caption = "Keep Folder Display Layout"
+        Me.tb_gr_KeepLayout.Delimiter = False
+        Me.tb_gr_KeepLayout.Id = 218
+        Me.tb_gr_KeepLayout.Image = Nothing
+        Me.tb_gr_KeepLayout.Name = "tb_gr_KeepLayout"
+        Me.tb_gr_KeepLayout.Text = "Keep Folder Display Layout"
+        Me.tb_gr_KeepLayout.UserData = Nothing
+        Me.tb_gr_ResetLayout.Caption = "Reset Folder Display Layout"
+        Me.tb_gr_ResetLayout.Delimiter = False
+        Me.tb_gr_ResetLayout.Id = 219
+        Me.tb_gr_ResetLayout.Image = Nothing
+        Me.tb_gr_ResetLayout.Name = "tb_gr_ResetLayout"
+        Me.tb_gr_ResetLayout.Text = "Reset Folder Display Layout"
+        Me.tb_gr_ResetLayout.UserData = Nothing
+        Me.tb_ExcelForm.Caption = "Excel Form..."
+        Me.tb_ExcelForm.Delimiter = False
+        Me.tb_ExcelForm.Id = 225
+        Me.tb_ExcelForm.Image = Nothing
+        Me.tb_ExcelForm.Name = "tb_ExcelForm"
+        Me.tb_ExcelForm.Text = "Excel Form..."
+        Me.tb_ExcelForm.UserData = Nothing
+        Me.tb_File_ExportOutputToExcel.Caption = "Export Output To Excel..."
+        Me.tb_File_ExportOutputToExcel.Delimiter = False
+        Me.tb_File_ExportOutputToExcel.Id = 236
+        Me.tb_File_ExportOutputToExcel.Image = Nothing
+        Me.tb_File_ExportOutputToExcel.Name = "tb_File_ExportOutputToExcel"
+        Me.tb_File_ExportOutputToExcel.Text = "Export Output To Excel..."
+        Me.tb_File_ExportOutputToExcel.UserData = Nothing
+        Me.C1Command2.Caption = "New Command"
+        Me.C1Command2.Delimiter = False
+        Me.C1Command2.Id = 239
+        Me.C1Command2.Image = Nothing
+        Me.C1Command2.Name = "C1Command2"
+        Me.C1Command2.Text = "New Command"
+        Me.C1Command2.UserData = Nothing
+        Me.C1Command3.Caption = "Metric Units..."
+        Me.C1Command3.Delimiter = False
+        Me.C1Command3.Id = 250
+        Me.C1Command3.Image = Nothing
+        Me.C1Command3.Name = "C1Command3"
+        Me.C1Command3.Text = "Metric Units..."
+        Me.C1Command3.UserData = Nothing
+        Me.tb_AnalysisInput_AnalysisSetup.Caption = "Analysis Setup"
+        Me.tb_AnalysisInput_AnalysisSetup.Delimiter = False
+        Me.tb_AnalysisInput_AnalysisSetup.Id = 227
+        Me.tb_AnalysisInput_AnalysisSetup.Image = Nothing
+        Me.tb_AnalysisInput_AnalysisSetup.Name = "tb_AnalysisInput_AnalysisSetup"
+        Me.tb_AnalysisInput_AnalysisSetup.Text = "Analysis Setup"
+        Me.tb_AnalysisInput_AnalysisSetup.UserData = Nothing
+        Me.tb_AnalysisInput_Traditional.Caption = "Traditional"
+        Me.tb_AnalysisInput_Traditional.Delimiter = False
+        Me.tb_AnalysisInput_Traditional.Id = 228
+        Me.tb_AnalysisInput_Traditional.Image = Nothing
+        Me.tb_AnalysisInput_Traditional.Name = "tb_AnalysisInput_Traditional"
+        Me.tb_AnalysisInput_Traditional.Text = "Traditional"
+        Me.tb_AnalysisInput_Traditional.UserData = Nothing
+        Me.BarButtonItem1.Caption = "BarButtonItem1"
+        Me.BarButtonItem1.Id = 243
+        Me.BarButtonItem1.Name = "BarButtonItem1"
+        Me.BarButtonItem2.Caption = "BarButtonItem2"
+        Me.BarButtonItem2.Id = 246
+        Me.BarButtonItem2.Name = "BarButtonItem2"
+        Me.BarButtonItem3.Caption = "BarButtonItem3"
+        Me.BarButtonItem3.Id = 255
+        Me.BarButtonItem3.Name = "BarButtonItem3"
+        Me.BarButtonItem4.Caption = "BarButtonItem4"
+        Me.BarButtonItem4.Id = 257
+        Me.BarButtonItem4.Name = "BarButtonItem4"
+        Me.BarButtonItem6.Caption = "BarButtonItem6"
+        Me.BarButtonItem6.Id = 267
+        Me.BarButtonItem6.Name = "BarButtonItem6"
+        Me.tb_ShowAllObjs.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Right
+        Me.tb_ShowAllObjs.Caption = "Toggle Simple View"
+        Me.tb_ShowAllObjs.Delimiter = False
+        Me.tb_ShowAllObjs.Id = 269
+        Me.tb_ShowAllObjs.Image = CType(resources.GetObject("tb_ShowAllObjs.Image"), System.Drawing.Image)
+        Me.tb_ShowAllObjs.ImageOptions.Image = CType(resources.GetObject("tb_ShowAllObjs.ImageOptions.Image"), System.Drawing.Image)
+        Me.tb_ShowAllObjs.Name = "tb_ShowAllObjs"
+        Me.tb_ShowAllObjs.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph
+        Me.tb_ShowAllObjs.Text = "Toggle Simple View"
+        Me.tb_ShowAllObjs.UserData = Nothing
+        Me.tb_ShowAllObjs.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
+        Me.BarButtonItem7.Caption = "BarButtonItem7"
+        Me.BarButtonItem7.Id = 272
+        Me.BarButtonItem7.Name = "BarButtonItem7"
+        Me.BarButtonItem8.Caption = "BarButtonItem8"
+        Me.BarButtonItem8.Id = 273
+        Me.BarButtonItem8.Name = "BarButtonItem8"
+        Me.BarButtonItem9.Caption = "BarButtonItem9"
+        Me.BarButtonItem9.Id = 274
+        Me.BarButtonItem9.Name = "BarButtonItem9"
+        Me.ToolTipController1.Appearance.Options.UseFont = True
+        Me.ToolTipController1.AppearanceTitle.Options.UseFont = True
+        Me.tb_developer_theme_DEAD.Caption = "Theme"
+        Me.tb_developer_theme_DEAD.Id = 150
+        Me.tb_developer_theme_DEAD.Name = "tb_developer_theme_DEAD"
+        Me.SkinDropDownButtonItem1.Id = 151
+        Me.SkinDropDownButtonItem1.Name = "SkinDropDownButtonItem1"
+        Me.ts_Popupsi.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_Cut, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_Copy), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_Duplicate), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Paste), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_Delete), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_SelectAll, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_SelectSpecial), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_P_Edit_Flow_Path), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_P_Arrange_Objects), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_sm_View_Zoom), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_P_Arrange_Segments, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_CustomIcon), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_AutoRotateIcon), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_CreateForceSet, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_NoSnap, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GFWProfile, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GFWTransientPipe), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GFWTransientJunction), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_Sizing_SelectCSG, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_Sizing_AddPipesToCSG, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_SetSizingLevelOnPipes), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_Sizing_AddDesignReqToPipes), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_P_CompareScenarios, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_GlobalPipeEdit, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_sm_Edit_Global_Junction)})
+        Me.ts_Popupsi.Manager = Me.BarManager1
+        Me.ts_Popupsi.Name = "ts_Popupsi"
+        Me.ts_sm_Renumbersi.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_RenumberWizard), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_RenumberAutomatic), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Edit_RenumberIncrement)})
+        Me.ts_sm_Renumbersi.Manager = Me.BarManager1
+        Me.ts_sm_Renumbersi.Name = "ts_sm_Renumbersi"
+        Me.TB_GLOBAL_EDITsi.Manager = Me.BarManager1
+        Me.TB_GLOBAL_EDITsi.Name = "TB_GLOBAL_EDITsi"
+        Me.ts_Primarysi.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeWorkspaceP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeModelDataP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeOutputP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeGraphResultsP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeVisualReportP)})
+        Me.ts_Primarysi.Manager = Me.BarManager1
+        Me.ts_Primarysi.Name = "ts_Primarysi"
+        Me.ts_GraphListsi.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_MultiScenario), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_Load, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_LoadInNewTab), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_FolderLoadMenu, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GroupSaveLayout, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GroupLoadLayout), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_FolderCloseItems, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GraphDeleteItems), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_PrintAll, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GraphMoveUp, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GraphMoveDown), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Gr_Rename), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_GraphSetCopy), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_AddNewGroup, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_delete, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_MovetoGroup, True)})
+        Me.ts_GraphListsi.Manager = Me.BarManager1
+        Me.ts_GraphListsi.Name = "ts_GraphListsi"
+        Me.RecoveryFile_BackgroundWorker.WorkerReportsProgress = True
+        Me.RecoveryFile_BackgroundWorker.WorkerSupportsCancellation = True
+        Me.AutoSave_BackgroundWorker.WorkerReportsProgress = True
+        Me.AutoSave_BackgroundWorker.WorkerSupportsCancellation = True
+        Me.TIM_RecoveryFile.Interval = 60000
+        Me.ImageCollection1.ImageSize = New System.Drawing.Size(24, 16)
+        Me.ImageCollection1.ImageStream = CType(resources.GetObject("ImageCollection1.ImageStream"), DevExpress.Utils.ImageCollectionStreamer)
+        Me.ImageCollection1.Images.SetKeyName(0, "toggle_off_24x16.png")
+        Me.ImageCollection1.Images.SetKeyName(1, "toggle_on_24x16.png")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(1080, 612)
+        Me.Controls.Add(Me.barDockControlLeft)
+        Me.Controls.Add(Me.barDockControlRight)
+        Me.Controls.Add(Me.barDockControlBottom)
+        Me.Controls.Add(Me.barDockControlTop)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.KeyPreview = True
+        Me.Name = "MDI_Form"
+        Me.Text = "FormX"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        CType(Me.DefaultBarAndDockingController1.Controller, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ts_Undo, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ts_Redo, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TS_Popup_SpecialConditions, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ts_WorkspaceMagnifier, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RepositoryItemSearchControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TB_ParaRepoItemComboBox, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ts_Popupsi, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ts_sm_Renumbersi, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TB_GLOBAL_EDITsi, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ts_Primarysi, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ts_GraphListsi, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ImageCollection1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class

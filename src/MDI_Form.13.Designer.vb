@@ -1,0 +1,4 @@
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,2554 @@
+Partial Class Orifice_Form
+    Inherits System.Windows.Forms.Form
+
+#Region "Windows Form Designer generated code "
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Orifice_Form))
+        Dim ChartTitle1 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
+        Dim ChartTitle2 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
+        Dim ChartTitle3 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
+        Dim ChartTitle4 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
+        Dim ChartTitle5 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
+        Dim ChartTitle6 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
+        Dim ChartTitle7 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.TIM_ButtonFlash = New System.Windows.Forms.Timer(Me.components)
+        Me.FRM_Elevation = New System.Windows.Forms.GroupBox
+        Me.TXT_Elevation = New System.Windows.Forms.TextBox
+        Me.CMB_ElevationUnits = New CodeBase.SelteVel
+        Me.TXT_ElevationOut = New System.Windows.Forms.TextBox
+        Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox
+        Me.LBL_ElevationIn = New System.Windows.Forms.Label
+        Me.LBL_ElevationOut = New System.Windows.Forms.Label
+        Me.FRM_Pipes = New System.Windows.Forms.GroupBox
+        Me.LBL_ConnectedPipe_Downstream = New System.Windows.Forms.Label
+        Me.LBL_ConnectedPipe_Upstream = New System.Windows.Forms.Label
+        Me.LBL_DownstreamPipe = New System.Windows.Forms.Label
+        Me.LBL_UpstreamPipe = New System.Windows.Forms.Label
+        Me.BTN_Jump = New System.Windows.Forms.Button
+        Me.BTN_OK = New System.Windows.Forms.Button
+        Me.BTN_Cancel = New System.Windows.Forms.Button
+        Me.BTN_Help = New System.Windows.Forms.Button
+        Me.TXT_JctNumber = New System.Windows.Forms.TextBox
+        Me.TAB_Specs = New CodeBase.RENVEVIATab
+        Me.TAB_LossModel = New CodeBase.RENVEVIATabPage
+        Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
+        Me.TXT_BaseArea = New System.Windows.Forms.TextBox
+        Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox
+        Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox
+        Me.CMB_RestrictedAreaUnits = New CodeBase.SelteVel
+        Me.FRM_BaseAreaType = New System.Windows.Forms.GroupBox
+        Me.CMB_UserBaseAreaUnits = New CodeBase.SelteVel
+        Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox
+        Me.CMB_BaseAreaType = New CodeBase.RENVEVIAComboBox
+        Me.CHK_ExitOrifice = New System.Windows.Forms.CheckBox
+        Me.FRM_OrificeDimensions = New System.Windows.Forms.GroupBox
+        Me.OPT_FlowAreaType_Diameter = New System.Windows.Forms.RadioButton
+        Me.OPT_FlowAreaType_Area = New System.Windows.Forms.RadioButton
+        Me.TXT_FlowArea = New System.Windows.Forms.TextBox
+        Me.CMB_FlowAreaUnits = New CodeBase.SelteVel
+        Me.TXT_R_D = New System.Windows.Forms.TextBox
+        Me.LBL_AreaRatioDownstream = New System.Windows.Forms.Label
+        Me.LBL_AreaRatioUpstream = New System.Windows.Forms.Label
+        Me.LBL_PipeGeometry = New System.Windows.Forms.Label
+        Me.LBL_AreaRatioUpstreamHeader = New System.Windows.Forms.Label
+        Me.LBL_AreaRatioDownstreamHeader = New System.Windows.Forms.Label
+        Me.LBL_PipeGeometryHeader = New System.Windows.Forms.Label
+        Me.LBL_R_D = New System.Windows.Forms.Label
+        Me.FRM_OrificeType = New System.Windows.Forms.GroupBox
+        Me.OPT_OrificeType_Sharp = New System.Windows.Forms.RadioButton
+        Me.OPT_OrificeType_Round = New System.Windows.Forms.RadioButton
+        Me.OPT_OrificeType_User = New System.Windows.Forms.RadioButton
+        Me.FRM_LossModel = New System.Windows.Forms.GroupBox
+        Me.OPT_Loss_Cd_Inline = New System.Windows.Forms.RadioButton
+        Me.BTN_Constants = New System.Windows.Forms.Button
+        Me.OPT_Loss_ResistanceCurve = New System.Windows.Forms.RadioButton
+        Me.OPT_Loss_KConstant = New System.Windows.Forms.RadioButton
+        Me.OPT_Loss_Cd = New System.Windows.Forms.RadioButton
+        Me.TXT_Loss = New System.Windows.Forms.TextBox
+        Me.TAB_Curve = New CodeBase.RENVEVIATab
+        Me.TAB_Curve_LossMultipliers = New CodeBase.RENVEVIATabPage
+        Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.BTN_EditLossGrid = New CodeBase.RENVEVIAButtonSplit
+        Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
+        Me.mClear = New System.Windows.Forms.ToolStripMenuItem
+        Me.mImport = New System.Windows.Forms.ToolStripMenuItem
+        Me.mCopy = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
+        Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem
+        Me.LBL_MultiplierDiameterUnits = New System.Windows.Forms.Label
+        Me.GRD_LossMultiplier = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Me.LBL_OptionalColor = New System.Windows.Forms.Label
+        Me.CMB_MultiplierDiameterUnits = New CodeBase.SelteVel
+        Me.TXT_Check = New System.Windows.Forms.TextBox
+        Me.BTN_GetNominalID = New System.Windows.Forms.Button
+        Me.TAB_Curve_Graph = New CodeBase.RENVEVIATabPage
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.GRA_Curve = New CodeBase.RENVEVIAGraph
+        Me.LBL_MaxAxis = New System.Windows.Forms.Label
+        Me.TXT_MaxAxisValue = New System.Windows.Forms.TextBox
+        Me.BTN_UpdateGraph = New System.Windows.Forms.Button
+        Me.TAB_Curve_ParametersAndConstants = New CodeBase.RENVEVIATabPage
+        Me.Panel3 = New System.Windows.Forms.Panel
+        Me.IMG_Equation = New System.Windows.Forms.PictureBox
+        Me.GRD_Constants = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Me.LBL_Loss = New System.Windows.Forms.Label
+        Me.FRM_ExitOrifice = New System.Windows.Forms.GroupBox
+        Me.TXT_BackPressure = New System.Windows.Forms.TextBox
+        Me.CMB_BackPressureUnits = New CodeBase.SelteVel
+        Me.OPT_BackPressureType_Pressure = New System.Windows.Forms.RadioButton
+        Me.CMB_BackTemperatureUnits = New CodeBase.SelteVel
+        Me.TXT_BackTemperature = New System.Windows.Forms.TextBox
+        Me.LBL_BackPressure = New System.Windows.Forms.Label
+        Me.LBL_BackTemperature = New System.Windows.Forms.Label
+        Me.OPT_BackPressureType_Head = New System.Windows.Forms.RadioButton
+        Me.TAB_Optional = New CodeBase.RENVEVIATabPage
+        Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
+        Me.LBL_GasVentWarning = New System.Windows.Forms.LinkLabel
+        Me.FRM_FillingDrainingVentProperties = New System.Windows.Forms.GroupBox
+        Me.LBL_FillingDrainingGasTemperature = New System.Windows.Forms.Label
+        Me.TXT_FillingDrainingGasTemperature = New System.Windows.Forms.TextBox
+        Me.CMB_FillingDrainingGasTemperatureUnits = New CodeBase.SelteVel
+        Me.LBL_FillingDrainingGasCdA = New System.Windows.Forms.Label
+        Me.CHK_FillingDrainingVentProperties = New System.Windows.Forms.CheckBox
+        Me.TXT_FillingDrainingGasCdA = New System.Windows.Forms.TextBox
+        Me.CMB_FillingDrainingGasCdAUnits = New CodeBase.SelteVel
+        Me.LBL_LayersInfoHelp = New System.Windows.Forms.LinkLabel
+        Me.FRM_Display = New System.Windows.Forms.GroupBox
+        Me.CHK_DisplayName = New System.Windows.Forms.CheckBox
+        Me.CHK_DisplayNumber = New System.Windows.Forms.CheckBox
+        Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox
+        Me.TXT_InitialPressure = New System.Windows.Forms.TextBox
+        Me.CMB_InitialPressureUnits = New CodeBase.SelteVel
+        Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton
+        Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton
+        Me.CMB_InitialTemperatureUnits = New CodeBase.SelteVel
+        Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox
+        Me.LBL_InitialPressure = New System.Windows.Forms.Label
+        Me.LBL_InitialTemperature = New System.Windows.Forms.Label
+        Me.FRM_Design = New System.Windows.Forms.GroupBox
+        Me.TXT_DesignFactorJct = New System.Windows.Forms.TextBox
+        Me.LBL_DesignFactorJct = New System.Windows.Forms.Label
+        Me.FRM_Icon = New System.Windows.Forms.GroupBox
+        Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox
+        Me.CMB_IconSize = New CodeBase.RENVEVIAComboBox
+        Me.BTN_ChangeIcon = New System.Windows.Forms.Button
+        Me.LBL_IconSize = New System.Windows.Forms.Label
+        Me.IMG_Icon = New System.Windows.Forms.PictureBox
+        Me.TAB_DesignAlerts = New CodeBase.RENVEVIATabPage
+        Me._FRM_DesignAlerts = New System.Windows.Forms.Panel
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.BTN_DAInvert = New System.Windows.Forms.Button
+        Me.BTN_DAAll = New System.Windows.Forms.Button
+        Me.BTN_DANone = New System.Windows.Forms.Button
+        Me.BTN_DAManager = New System.Windows.Forms.Button
+        Me.LST_DesignAlerts = New CodeBase.RENVEVIACheckedListBox
+        Me.TAB_Sizing = New CodeBase.RENVEVIATabPage
+        Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
+        Me.BTN_Constraints = New System.Windows.Forms.Button
+        Me.BTN_SizingSummary = New System.Windows.Forms.Button
+        Me.BTN_SelectConstraint_None = New System.Windows.Forms.Button
+        Me.BTN_SelectConstraint_All = New System.Windows.Forms.Button
+        Me.BTN_SelectConstraint_Invert = New System.Windows.Forms.Button
+        Me.LST_Constraints = New CodeBase.RENVEVIACheckedListBox
+        Me.BTN_SetJctCost = New System.Windows.Forms.Button
+        Me.LST_CostsInfo = New CodeBase.RENVEVIAListBox
+        Me.FRM_Sizing = New System.Windows.Forms.GroupBox
+        Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton
+        Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton
+        Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton
+        Me.LBL_Constraints = New System.Windows.Forms.Label
+        Me.LBL_CostDBDesc = New System.Windows.Forms.Label
+        Me.TAB_Notes = New CodeBase.RENVEVIATabPage
+        Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
+        Me.BTN_ClearText = New System.Windows.Forms.Button
+        Me.TXT_Notes = New System.Windows.Forms.TextBox
+        Me.TAB_Status = New CodeBase.RENVEVIATabPage
+        Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
+        Me.LST_Undefined = New CodeBase.RENVEVIAListBox
+        Me.LBL_Undefined = New System.Windows.Forms.Label
+        Me.LBL_ReadOnly = New System.Windows.Forms.Label
+        Me.LBL_JctNumber = New System.Windows.Forms.Label
+        Me.LBL_SameAs = New System.Windows.Forms.Label
+        Me.LBL_Name = New System.Windows.Forms.Label
+        Me.LBL_CustomList = New System.Windows.Forms.Label
+        Me.CMB_SameAs = New CodeBase.RENVEVIAComboBox
+        Me.CMB_Name = New CodeBase.RENVEVIAComboBox
+        Me.CMB_CustomList = New CodeBase.RENVEVIAComboBox
+        Me.TTP_InputInvalid = New System.Windows.Forms.ToolTip(Me.components)
+        Me.FRM_Elevation.SuspendLayout()
+        Me.FRM_Pipes.SuspendLayout()
+        CType(Me.TAB_Specs, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TAB_Specs.SuspendLayout()
+        Me.TAB_LossModel.SuspendLayout()
+        Me._FRM_TabFolder_0.SuspendLayout()
+        Me.FRM_RestrictedArea.SuspendLayout()
+        Me.FRM_BaseAreaType.SuspendLayout()
+        Me.FRM_OrificeDimensions.SuspendLayout()
+        Me.FRM_OrificeType.SuspendLayout()
+        Me.FRM_LossModel.SuspendLayout()
+        CType(Me.TAB_Curve, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TAB_Curve.SuspendLayout()
+        Me.TAB_Curve_LossMultipliers.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.mEditGrid.SuspendLayout()
+        CType(Me.GRD_LossMultiplier, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TAB_Curve_Graph.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        CType(Me.GRA_Curve, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TAB_Curve_ParametersAndConstants.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        CType(Me.IMG_Equation, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GRD_Constants, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.FRM_ExitOrifice.SuspendLayout()
+        Me.TAB_Optional.SuspendLayout()
+        Me._FRM_TabFolder_1.SuspendLayout()
+        Me.FRM_FillingDrainingVentProperties.SuspendLayout()
+        Me.FRM_Display.SuspendLayout()
+        Me.FRM_InitialPressure.SuspendLayout()
+        Me.FRM_Design.SuspendLayout()
+        Me.FRM_Icon.SuspendLayout()
+        CType(Me.IMG_Icon, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TAB_DesignAlerts.SuspendLayout()
+        Me._FRM_DesignAlerts.SuspendLayout()
+        Me.TAB_Sizing.SuspendLayout()
+        Me._FRM_TabFolder_2.SuspendLayout()
+        Me.FRM_Sizing.SuspendLayout()
+        Me.TAB_Notes.SuspendLayout()
+        Me._FRM_TabFolder_3.SuspendLayout()
+        Me.TAB_Status.SuspendLayout()
+        Me._FRM_TabFolder_4.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TIM_ButtonFlash
+        '
+        Me.TIM_ButtonFlash.Interval = 250
+        '
+        'FRM_Elevation
+        '
+        Me.FRM_Elevation.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_Elevation.Controls.Add(Me.TXT_Elevation)
+        Me.FRM_Elevation.Controls.Add(Me.CMB_ElevationUnits)
+        Me.FRM_Elevation.Controls.Add(Me.TXT_ElevationOut)
+        Me.FRM_Elevation.Controls.Add(Me.CHK_ElevationSame)
+        Me.FRM_Elevation.Controls.Add(Me.LBL_ElevationIn)
+        Me.FRM_Elevation.Controls.Add(Me.LBL_ElevationOut)
+        Me.FRM_Elevation.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_Elevation.Location = New System.Drawing.Point(353, 52)
+        Me.FRM_Elevation.Name = "FRM_Elevation"
+        Me.FRM_Elevation.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_Elevation.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_Elevation.Size = New System.Drawing.Size(203, 67)
+        Me.FRM_Elevation.TabIndex = 14
+        Me.FRM_Elevation.TabStop = False
+        Me.FRM_Elevation.Text = "Ele&vation"
+        '
+        'TXT_Elevation
+        '
+        Me.TXT_Elevation.AcceptsReturn = True
+        Me.TXT_Elevation.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_Elevation.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_Elevation.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_Elevation.Location = New System.Drawing.Point(41, 18)
+        Me.TXT_Elevation.MaxLength = 0
+        Me.TXT_Elevation.Name = "TXT_Elevation"
+        Me.TXT_Elevation.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_Elevation.Size = New System.Drawing.Size(63, 23)
+        Me.TXT_Elevation.TabIndex = 1
+        '
+        'CMB_ElevationUnits
+        '
+        Me.CMB_ElevationUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_ElevationUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_ElevationUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_ElevationUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_ElevationUnits.Location = New System.Drawing.Point(107, 18)
+        Me.CMB_ElevationUnits.Name = "CMB_ElevationUnits"
+        Me.CMB_ElevationUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_ElevationUnits.Size = New System.Drawing.Size(91, 25)
+        Me.CMB_ElevationUnits.TabIndex = 2
+        '
+        'TXT_ElevationOut
+        '
+        Me.TXT_ElevationOut.AcceptsReturn = True
+        Me.TXT_ElevationOut.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_ElevationOut.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_ElevationOut.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_ElevationOut.Location = New System.Drawing.Point(41, 41)
+        Me.TXT_ElevationOut.MaxLength = 0
+        Me.TXT_ElevationOut.Name = "TXT_ElevationOut"
+        Me.TXT_ElevationOut.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_ElevationOut.Size = New System.Drawing.Size(63, 23)
+        Me.TXT_ElevationOut.TabIndex = 4
+        '
+        'CHK_ElevationSame
+        '
+        Me.CHK_ElevationSame.BackColor = System.Drawing.SystemColors.Control
+        Me.CHK_ElevationSame.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CHK_ElevationSame.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.CHK_ElevationSame.Location = New System.Drawing.Point(107, 44)
+        Me.CHK_ElevationSame.Name = "CHK_ElevationSame"
+        Me.CHK_ElevationSame.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CHK_ElevationSame.Size = New System.Drawing.Size(91, 17)
+        Me.CHK_ElevationSame.TabIndex = 5
+        Me.CHK_ElevationSame.Text = "Same as Inlet"
+        Me.CHK_ElevationSame.UseVisualStyleBackColor = False
+        '
+        'LBL_ElevationIn
+        '
+        Me.LBL_ElevationIn.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_ElevationIn.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_ElevationIn.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_ElevationIn.Location = New System.Drawing.Point(6, 21)
+        Me.LBL_ElevationIn.Name = "LBL_ElevationIn"
+        Me.LBL_ElevationIn.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_ElevationIn.Size = New System.Drawing.Size(33, 15)
+        Me.LBL_ElevationIn.TabIndex = 0
+        Me.LBL_ElevationIn.Text = "Inlet:"
+        '
+        'LBL_ElevationOut
+        '
+        Me.LBL_ElevationOut.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_ElevationOut.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_ElevationOut.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_ElevationOut.Location = New System.Drawing.Point(6, 45)
+        Me.LBL_ElevationOut.Name = "LBL_ElevationOut"
+        Me.LBL_ElevationOut.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_ElevationOut.Size = New System.Drawing.Size(38, 15)
+        Me.LBL_ElevationOut.TabIndex = 3
+        Me.LBL_ElevationOut.Text = "Outlet:"
+        '
+        'FRM_Pipes
+        '
+        Me.FRM_Pipes.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_Pipes.Controls.Add(Me.LBL_ConnectedPipe_Downstream)
+        Me.FRM_Pipes.Controls.Add(Me.LBL_ConnectedPipe_Upstream)
+        Me.FRM_Pipes.Controls.Add(Me.LBL_DownstreamPipe)
+        Me.FRM_Pipes.Controls.Add(Me.LBL_UpstreamPipe)
+        Me.FRM_Pipes.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_Pipes.Location = New System.Drawing.Point(353, 2)
+        Me.FRM_Pipes.Name = "FRM_Pipes"
+        Me.FRM_Pipes.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_Pipes.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_Pipes.Size = New System.Drawing.Size(203, 48)
+        Me.FRM_Pipes.TabIndex = 13
+        Me.FRM_Pipes.TabStop = False
+        '
+        'LBL_ConnectedPipe_Downstream
+        '
+        Me.LBL_ConnectedPipe_Downstream.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_ConnectedPipe_Downstream.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_ConnectedPipe_Downstream.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_ConnectedPipe_Downstream.Location = New System.Drawing.Point(149, 29)
+        Me.LBL_ConnectedPipe_Downstream.Name = "LBL_ConnectedPipe_Downstream"
+        Me.LBL_ConnectedPipe_Downstream.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_ConnectedPipe_Downstream.Size = New System.Drawing.Size(43, 14)
+        Me.LBL_ConnectedPipe_Downstream.TabIndex = 3
+        Me.LBL_ConnectedPipe_Downstream.Text = "2"
+        Me.LBL_ConnectedPipe_Downstream.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'LBL_ConnectedPipe_Upstream
+        '
+        Me.LBL_ConnectedPipe_Upstream.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_ConnectedPipe_Upstream.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_ConnectedPipe_Upstream.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_ConnectedPipe_Upstream.Location = New System.Drawing.Point(149, 11)
+        Me.LBL_ConnectedPipe_Upstream.Name = "LBL_ConnectedPipe_Upstream"
+        Me.LBL_ConnectedPipe_Upstream.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_ConnectedPipe_Upstream.Size = New System.Drawing.Size(43, 14)
+        Me.LBL_ConnectedPipe_Upstream.TabIndex = 1
+        Me.LBL_ConnectedPipe_Upstream.Text = "1"
+        Me.LBL_ConnectedPipe_Upstream.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'LBL_DownstreamPipe
+        '
+        Me.LBL_DownstreamPipe.AutoSize = True
+        Me.LBL_DownstreamPipe.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_DownstreamPipe.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_DownstreamPipe.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_DownstreamPipe.Location = New System.Drawing.Point(8, 29)
+        Me.LBL_DownstreamPipe.Name = "LBL_DownstreamPipe"
+        Me.LBL_DownstreamPipe.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_DownstreamPipe.Size = New System.Drawing.Size(122, 17)
+        Me.LBL_DownstreamPipe.TabIndex = 2
+        Me.LBL_DownstreamPipe.Text = "Downstream Pipe:"
+        '
+        'LBL_UpstreamPipe
+        '
+        Me.LBL_UpstreamPipe.AutoSize = True
+        Me.LBL_UpstreamPipe.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_UpstreamPipe.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_UpstreamPipe.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_UpstreamPipe.Location = New System.Drawing.Point(8, 11)
+        Me.LBL_UpstreamPipe.Name = "LBL_UpstreamPipe"
+        Me.LBL_UpstreamPipe.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_UpstreamPipe.Size = New System.Drawing.Size(105, 17)
+        Me.LBL_UpstreamPipe.TabIndex = 0
+        Me.LBL_UpstreamPipe.Text = "Upstream Pipe:"
+        '
+        'BTN_Jump
+        '
+        Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BTN_Jump.Location = New System.Drawing.Point(698, 63)
+        Me.BTN_Jump.Name = "BTN_Jump"
+        Me.BTN_Jump.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_Jump.Size = New System.Drawing.Size(85, 27)
+        Me.BTN_Jump.TabIndex = 2
+        Me.BTN_Jump.Text = "     &Jump..."
+        Me.BTN_Jump.UseVisualStyleBackColor = False
+        '
+        'BTN_OK
+        '
+        Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BTN_OK.Location = New System.Drawing.Point(698, 7)
+        Me.BTN_OK.Name = "BTN_OK"
+        Me.BTN_OK.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_OK.Size = New System.Drawing.Size(85, 27)
+        Me.BTN_OK.TabIndex = 0
+        Me.BTN_OK.Text = "&OK"
+        Me.BTN_OK.UseVisualStyleBackColor = False
+        '
+        'BTN_Cancel
+        '
+        Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BTN_Cancel.Location = New System.Drawing.Point(698, 35)
+        Me.BTN_Cancel.Name = "BTN_Cancel"
+        Me.BTN_Cancel.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_Cancel.Size = New System.Drawing.Size(85, 27)
+        Me.BTN_Cancel.TabIndex = 1
+        Me.BTN_Cancel.Text = "     Cancel"
+        Me.BTN_Cancel.UseVisualStyleBackColor = False
+        '
+        'BTN_Help
+        '
+        Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BTN_Help.Location = New System.Drawing.Point(698, 91)
+        Me.BTN_Help.Name = "BTN_Help"
+        Me.BTN_Help.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_Help.Size = New System.Drawing.Size(85, 27)
+        Me.BTN_Help.TabIndex = 3
+        Me.BTN_Help.Text = "&Help"
+        Me.BTN_Help.UseVisualStyleBackColor = False
+        '
+        'TXT_JctNumber
+        '
+        Me.TXT_JctNumber.AcceptsReturn = True
+        Me.TXT_JctNumber.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_JctNumber.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_JctNumber.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_JctNumber.Location = New System.Drawing.Point(128, 12)
+        Me.TXT_JctNumber.MaxLength = 0
+        Me.TXT_JctNumber.Name = "TXT_JctNumber"
+        Me.TXT_JctNumber.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_JctNumber.Size = New System.Drawing.Size(65, 23)
+        Me.TXT_JctNumber.TabIndex = 5
+        '
+        'TAB_Specs
+        '
+        Me.TAB_Specs.Alignment = System.Windows.Forms.TabAlignment.Top
+        Me.TAB_Specs.Controls.Add(Me.TAB_LossModel)
+        Me.TAB_Specs.Controls.Add(Me.TAB_Optional)
+        Me.TAB_Specs.Controls.Add(Me.TAB_DesignAlerts)
+        Me.TAB_Specs.Controls.Add(Me.TAB_Sizing)
+        Me.TAB_Specs.Controls.Add(Me.TAB_Notes)
+        Me.TAB_Specs.Controls.Add(Me.TAB_Status)
+        Me.TAB_Specs.ImageList = Nothing
+        Me.TAB_Specs.Location = New System.Drawing.Point(10, 124)
+        Me.TAB_Specs.Name = "TAB_Specs"
+        Me.TAB_Specs.SelectedIndex = 1
+        Me.TAB_Specs.SelectedTab = Me.TAB_Optional
+        Me.TAB_Specs.SelectedTabPage = Me.TAB_LossModel
+        Me.TAB_Specs.ShowTabHeader = DevExpress.Utils.DefaultBoolean.[True]
+        Me.TAB_Specs.ShowTabs = True
+        Me.TAB_Specs.Size = New System.Drawing.Size(773, 409)
+        Me.TAB_Specs.TabIndex = 15
+        Me.TAB_Specs.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.TAB_LossModel, Me.TAB_Optional, Me.TAB_DesignAlerts, Me.TAB_Sizing, Me.TAB_Notes, Me.TAB_Status})
+        Me.TAB_Specs.TabsSpacing = 0
+        '
+        'TAB_LossModel
+        '
+        Me.TAB_LossModel.Appearance.PageClient.BackColor = System.Drawing.SystemColors.Control
+        Me.TAB_LossModel.Appearance.PageClient.Options.UseBackColor = True
+        Me.TAB_LossModel.Controls.Add(Me._FRM_TabFolder_0)
+        Me.TAB_LossModel.Name = "TAB_LossModel"
+        Me.TAB_LossModel.Size = New System.Drawing.Size(771, 378)
+        Me.TAB_LossModel.TabVisible = True
+        Me.TAB_LossModel.Text = "&Loss Model"
+        '
+        '_FRM_TabFolder_0
+        '
+        Me._FRM_TabFolder_0.AutoSize = True
+        Me._FRM_TabFolder_0.BackColor = System.Drawing.SystemColors.Control
+        Me._FRM_TabFolder_0.Controls.Add(Me.TXT_BaseArea)
+        Me._FRM_TabFolder_0.Controls.Add(Me.FRM_RestrictedArea)
+        Me._FRM_TabFolder_0.Controls.Add(Me.FRM_BaseAreaType)
+        Me._FRM_TabFolder_0.Controls.Add(Me.CHK_ExitOrifice)
+        Me._FRM_TabFolder_0.Controls.Add(Me.FRM_OrificeDimensions)
+        Me._FRM_TabFolder_0.Controls.Add(Me.FRM_OrificeType)
+        Me._FRM_TabFolder_0.Controls.Add(Me.FRM_LossModel)
+        Me._FRM_TabFolder_0.Controls.Add(Me.TXT_Loss)
+        Me._FRM_TabFolder_0.Controls.Add(Me.TAB_Curve)
+        Me._FRM_TabFolder_0.Controls.Add(Me.LBL_Loss)
+        Me._FRM_TabFolder_0.Controls.Add(Me.FRM_ExitOrifice)
+        Me._FRM_TabFolder_0.Cursor = System.Windows.Forms.Cursors.Default
+        Me._FRM_TabFolder_0.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_TabFolder_0.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._FRM_TabFolder_0.Location = New System.Drawing.Point(0, 0)
+        Me._FRM_TabFolder_0.Margin = New System.Windows.Forms.Padding(0)
+        Me._FRM_TabFolder_0.Name = "_FRM_TabFolder_0"
+        Me._FRM_TabFolder_0.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._FRM_TabFolder_0.Size = New System.Drawing.Size(964, 473)
+        Me._FRM_TabFolder_0.TabIndex = 0
+        Me._FRM_TabFolder_0.Text = "Frame1"
+        '
+        'TXT_BaseArea
+        '
+        Me.TXT_BaseArea.BackColor = System.Drawing.SystemColors.Control
+        Me.TXT_BaseArea.HideSelection = False
+        Me.TXT_BaseArea.Location = New System.Drawing.Point(193, 236)
+        Me.TXT_BaseArea.MaxLength = 0
+        Me.TXT_BaseArea.Multiline = True
+        Me.TXT_BaseArea.Name = "TXT_BaseArea"
+        Me.TXT_BaseArea.ReadOnly = True
+        Me.TXT_BaseArea.Size = New System.Drawing.Size(205, 37)
+        Me.TXT_BaseArea.TabIndex = 7
+        Me.TXT_BaseArea.Text = "Base Area: Upstream pipe not specified"
+        '
+        'FRM_RestrictedArea
+        '
+        Me.FRM_RestrictedArea.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_RestrictedArea.Controls.Add(Me.TXT_RestrictedArea)
+        Me.FRM_RestrictedArea.Controls.Add(Me.CMB_RestrictedAreaUnits)
+        Me.FRM_RestrictedArea.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_RestrictedArea.Location = New System.Drawing.Point(14, 306)
+        Me.FRM_RestrictedArea.Name = "FRM_RestrictedArea"
+        Me.FRM_RestrictedArea.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_RestrictedArea.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_RestrictedArea.Size = New System.Drawing.Size(168, 69)
+        Me.FRM_RestrictedArea.TabIndex = 3
+        Me.FRM_RestrictedArea.TabStop = False
+        Me.FRM_RestrictedArea.Text = "Re&stricted Flow Area (optional)"
+        '
+        'TXT_RestrictedArea
+        '
+        Me.TXT_RestrictedArea.AcceptsReturn = True
+        Me.TXT_RestrictedArea.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_RestrictedArea.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_RestrictedArea.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_RestrictedArea.Location = New System.Drawing.Point(13, 29)
+        Me.TXT_RestrictedArea.MaxLength = 0
+        Me.TXT_RestrictedArea.Name = "TXT_RestrictedArea"
+        Me.TXT_RestrictedArea.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_RestrictedArea.Size = New System.Drawing.Size(54, 23)
+        Me.TXT_RestrictedArea.TabIndex = 0
+        '
+        'CMB_RestrictedAreaUnits
+        '
+        Me.CMB_RestrictedAreaUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_RestrictedAreaUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_RestrictedAreaUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_RestrictedAreaUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_RestrictedAreaUnits.Location = New System.Drawing.Point(71, 29)
+        Me.CMB_RestrictedAreaUnits.Name = "CMB_RestrictedAreaUnits"
+        Me.CMB_RestrictedAreaUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_RestrictedAreaUnits.Size = New System.Drawing.Size(87, 25)
+        Me.CMB_RestrictedAreaUnits.TabIndex = 1
+        '
+        'FRM_BaseAreaType
+        '
+        Me.FRM_BaseAreaType.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_BaseAreaType.Controls.Add(Me.CMB_UserBaseAreaUnits)
+        Me.FRM_BaseAreaType.Controls.Add(Me.TXT_UserBaseArea)
+        Me.FRM_BaseAreaType.Controls.Add(Me.CMB_BaseAreaType)
+        Me.FRM_BaseAreaType.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_BaseAreaType.Location = New System.Drawing.Point(14, 234)
+        Me.FRM_BaseAreaType.Name = "FRM_BaseAreaType"
+        Me.FRM_BaseAreaType.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_BaseAreaType.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_BaseAreaType.Size = New System.Drawing.Size(168, 69)
+        Me.FRM_BaseAreaType.TabIndex = 2
+        Me.FRM_BaseAreaType.TabStop = False
+        Me.FRM_BaseAreaType.Text = "Basis Area for Loss Model"
+        '
+        'CMB_UserBaseAreaUnits
+        '
+        Me.CMB_UserBaseAreaUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_UserBaseAreaUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_UserBaseAreaUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_UserBaseAreaUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_UserBaseAreaUnits.Location = New System.Drawing.Point(71, 43)
+        Me.CMB_UserBaseAreaUnits.Name = "CMB_UserBaseAreaUnits"
+        Me.CMB_UserBaseAreaUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_UserBaseAreaUnits.Size = New System.Drawing.Size(87, 25)
+        Me.CMB_UserBaseAreaUnits.TabIndex = 2
+        '
+        'TXT_UserBaseArea
+        '
+        Me.TXT_UserBaseArea.AcceptsReturn = True
+        Me.TXT_UserBaseArea.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_UserBaseArea.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_UserBaseArea.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_UserBaseArea.Location = New System.Drawing.Point(13, 43)
+        Me.TXT_UserBaseArea.MaxLength = 0
+        Me.TXT_UserBaseArea.Name = "TXT_UserBaseArea"
+        Me.TXT_UserBaseArea.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_UserBaseArea.Size = New System.Drawing.Size(54, 23)
+        Me.TXT_UserBaseArea.TabIndex = 1
+        '
+        'CMB_BaseAreaType
+        '
+        Me.CMB_BaseAreaType.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_BaseAreaType.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_BaseAreaType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_BaseAreaType.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_BaseAreaType.Location = New System.Drawing.Point(13, 19)
+        Me.CMB_BaseAreaType.Name = "CMB_BaseAreaType"
+        Me.CMB_BaseAreaType.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_BaseAreaType.Size = New System.Drawing.Size(145, 25)
+        Me.CMB_BaseAreaType.TabIndex = 0
+        '
+        'CHK_ExitOrifice
+        '
+        Me.CHK_ExitOrifice.BackColor = System.Drawing.SystemColors.Control
+        Me.CHK_ExitOrifice.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CHK_ExitOrifice.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.CHK_ExitOrifice.Location = New System.Drawing.Point(204, 284)
+        Me.CHK_ExitOrifice.Name = "CHK_ExitOrifice"
+        Me.CHK_ExitOrifice.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CHK_ExitOrifice.Size = New System.Drawing.Size(128, 17)
+        Me.CHK_ExitOrifice.TabIndex = 9
+        Me.CHK_ExitOrifice.Text = "E&xit Orifice (optional)"
+        Me.CHK_ExitOrifice.UseVisualStyleBackColor = False
+        '
+        'FRM_OrificeDimensions
+        '
+        Me.FRM_OrificeDimensions.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_OrificeDimensions.Controls.Add(Me.OPT_FlowAreaType_Diameter)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.OPT_FlowAreaType_Area)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.TXT_FlowArea)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.CMB_FlowAreaUnits)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.TXT_R_D)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.LBL_AreaRatioDownstream)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.LBL_AreaRatioUpstream)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.LBL_PipeGeometry)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.LBL_AreaRatioUpstreamHeader)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.LBL_AreaRatioDownstreamHeader)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.LBL_PipeGeometryHeader)
+        Me.FRM_OrificeDimensions.Controls.Add(Me.LBL_R_D)
+        Me.FRM_OrificeDimensions.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_OrificeDimensions.Location = New System.Drawing.Point(192, 9)
+        Me.FRM_OrificeDimensions.Name = "FRM_OrificeDimensions"
+        Me.FRM_OrificeDimensions.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_OrificeDimensions.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_OrificeDimensions.Size = New System.Drawing.Size(193, 179)
+        Me.FRM_OrificeDimensions.TabIndex = 4
+        Me.FRM_OrificeDimensions.TabStop = False
+        Me.FRM_OrificeDimensions.Text = "Orifice Dimensions"
+        '
+        'OPT_FlowAreaType_Diameter
+        '
+        Me.OPT_FlowAreaType_Diameter.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_FlowAreaType_Diameter.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_FlowAreaType_Diameter.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_FlowAreaType_Diameter.Location = New System.Drawing.Point(90, 111)
+        Me.OPT_FlowAreaType_Diameter.Name = "OPT_FlowAreaType_Diameter"
+        Me.OPT_FlowAreaType_Diameter.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_FlowAreaType_Diameter.Size = New System.Drawing.Size(82, 18)
+        Me.OPT_FlowAreaType_Diameter.TabIndex = 7
+        Me.OPT_FlowAreaType_Diameter.TabStop = True
+        Me.OPT_FlowAreaType_Diameter.Tag = "1"
+        Me.OPT_FlowAreaType_Diameter.Text = "D&iameter"
+        Me.OPT_FlowAreaType_Diameter.UseVisualStyleBackColor = False
+        '
+        'OPT_FlowAreaType_Area
+        '
+        Me.OPT_FlowAreaType_Area.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_FlowAreaType_Area.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_FlowAreaType_Area.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_FlowAreaType_Area.Location = New System.Drawing.Point(18, 111)
+        Me.OPT_FlowAreaType_Area.Name = "OPT_FlowAreaType_Area"
+        Me.OPT_FlowAreaType_Area.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_FlowAreaType_Area.Size = New System.Drawing.Size(61, 18)
+        Me.OPT_FlowAreaType_Area.TabIndex = 6
+        Me.OPT_FlowAreaType_Area.TabStop = True
+        Me.OPT_FlowAreaType_Area.Tag = "0"
+        Me.OPT_FlowAreaType_Area.Text = "A&rea"
+        Me.OPT_FlowAreaType_Area.UseVisualStyleBackColor = False
+        '
+        'TXT_FlowArea
+        '
+        Me.TXT_FlowArea.AcceptsReturn = True
+        Me.TXT_FlowArea.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_FlowArea.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_FlowArea.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_FlowArea.Location = New System.Drawing.Point(15, 130)
+        Me.TXT_FlowArea.MaxLength = 0
+        Me.TXT_FlowArea.Name = "TXT_FlowArea"
+        Me.TXT_FlowArea.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_FlowArea.Size = New System.Drawing.Size(67, 23)
+        Me.TXT_FlowArea.TabIndex = 8
+        '
+        'CMB_FlowAreaUnits
+        '
+        Me.CMB_FlowAreaUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_FlowAreaUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_FlowAreaUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_FlowAreaUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_FlowAreaUnits.Location = New System.Drawing.Point(90, 130)
+        Me.CMB_FlowAreaUnits.Name = "CMB_FlowAreaUnits"
+        Me.CMB_FlowAreaUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_FlowAreaUnits.Size = New System.Drawing.Size(96, 25)
+        Me.CMB_FlowAreaUnits.TabIndex = 9
+        '
+        'TXT_R_D
+        '
+        Me.TXT_R_D.AcceptsReturn = True
+        Me.TXT_R_D.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_R_D.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_R_D.Enabled = False
+        Me.TXT_R_D.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_R_D.Location = New System.Drawing.Point(43, 153)
+        Me.TXT_R_D.MaxLength = 0
+        Me.TXT_R_D.Name = "TXT_R_D"
+        Me.TXT_R_D.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_R_D.Size = New System.Drawing.Size(67, 23)
+        Me.TXT_R_D.TabIndex = 11
+        '
+        'LBL_AreaRatioDownstream
+        '
+        Me.LBL_AreaRatioDownstream.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_AreaRatioDownstream.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_AreaRatioDownstream.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_AreaRatioDownstream.Location = New System.Drawing.Point(37, 94)
+        Me.LBL_AreaRatioDownstream.Name = "LBL_AreaRatioDownstream"
+        Me.LBL_AreaRatioDownstream.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_AreaRatioDownstream.Size = New System.Drawing.Size(93, 13)
+        Me.LBL_AreaRatioDownstream.TabIndex = 5
+        Me.LBL_AreaRatioDownstream.Text = "Unspecified"
+        '
+        'LBL_AreaRatioUpstream
+        '
+        Me.LBL_AreaRatioUpstream.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_AreaRatioUpstream.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_AreaRatioUpstream.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_AreaRatioUpstream.Location = New System.Drawing.Point(37, 63)
+        Me.LBL_AreaRatioUpstream.Name = "LBL_AreaRatioUpstream"
+        Me.LBL_AreaRatioUpstream.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_AreaRatioUpstream.Size = New System.Drawing.Size(93, 13)
+        Me.LBL_AreaRatioUpstream.TabIndex = 3
+        Me.LBL_AreaRatioUpstream.Text = "Unspecified"
+        '
+        'LBL_PipeGeometry
+        '
+        Me.LBL_PipeGeometry.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_PipeGeometry.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_PipeGeometry.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_PipeGeometry.Location = New System.Drawing.Point(37, 32)
+        Me.LBL_PipeGeometry.Name = "LBL_PipeGeometry"
+        Me.LBL_PipeGeometry.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_PipeGeometry.Size = New System.Drawing.Size(93, 13)
+        Me.LBL_PipeGeometry.TabIndex = 1
+        Me.LBL_PipeGeometry.Text = "Unspecified"
+        '
+        'LBL_AreaRatioUpstreamHeader
+        '
+        Me.LBL_AreaRatioUpstreamHeader.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_AreaRatioUpstreamHeader.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_AreaRatioUpstreamHeader.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_AreaRatioUpstreamHeader.Location = New System.Drawing.Point(16, 50)
+        Me.LBL_AreaRatioUpstreamHeader.Name = "LBL_AreaRatioUpstreamHeader"
+        Me.LBL_AreaRatioUpstreamHeader.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_AreaRatioUpstreamHeader.Size = New System.Drawing.Size(168, 13)
+        Me.LBL_AreaRatioUpstreamHeader.TabIndex = 2
+        Me.LBL_AreaRatioUpstreamHeader.Text = "Area Ratio, Orifice/Upstream:"
+        '
+        'LBL_AreaRatioDownstreamHeader
+        '
+        Me.LBL_AreaRatioDownstreamHeader.AutoSize = True
+        Me.LBL_AreaRatioDownstreamHeader.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_AreaRatioDownstreamHeader.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_AreaRatioDownstreamHeader.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_AreaRatioDownstreamHeader.Location = New System.Drawing.Point(16, 81)
+        Me.LBL_AreaRatioDownstreamHeader.Name = "LBL_AreaRatioDownstreamHeader"
+        Me.LBL_AreaRatioDownstreamHeader.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_AreaRatioDownstreamHeader.Size = New System.Drawing.Size(210, 17)
+        Me.LBL_AreaRatioDownstreamHeader.TabIndex = 4
+        Me.LBL_AreaRatioDownstreamHeader.Text = "Area Ratio, Orifice/Downstream:"
+        '
+        'LBL_PipeGeometryHeader
+        '
+        Me.LBL_PipeGeometryHeader.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_PipeGeometryHeader.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_PipeGeometryHeader.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_PipeGeometryHeader.Location = New System.Drawing.Point(16, 19)
+        Me.LBL_PipeGeometryHeader.Name = "LBL_PipeGeometryHeader"
+        Me.LBL_PipeGeometryHeader.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_PipeGeometryHeader.Size = New System.Drawing.Size(165, 13)
+        Me.LBL_PipeGeometryHeader.TabIndex = 0
+        Me.LBL_PipeGeometryHeader.Text = "Connecting Pipe Geometry:"
+        '
+        'LBL_R_D
+        '
+        Me.LBL_R_D.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_R_D.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_R_D.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_R_D.Location = New System.Drawing.Point(16, 156)
+        Me.LBL_R_D.Name = "LBL_R_D"
+        Me.LBL_R_D.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_R_D.Size = New System.Drawing.Size(35, 13)
+        Me.LBL_R_D.TabIndex = 10
+        Me.LBL_R_D.Text = "r/&D:"
+        '
+        'FRM_OrificeType
+        '
+        Me.FRM_OrificeType.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_OrificeType.Controls.Add(Me.OPT_OrificeType_Sharp)
+        Me.FRM_OrificeType.Controls.Add(Me.OPT_OrificeType_Round)
+        Me.FRM_OrificeType.Controls.Add(Me.OPT_OrificeType_User)
+        Me.FRM_OrificeType.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_OrificeType.Location = New System.Drawing.Point(14, 9)
+        Me.FRM_OrificeType.Name = "FRM_OrificeType"
+        Me.FRM_OrificeType.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_OrificeType.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_OrificeType.Size = New System.Drawing.Size(168, 81)
+        Me.FRM_OrificeType.TabIndex = 0
+        Me.FRM_OrificeType.TabStop = False
+        Me.FRM_OrificeType.Text = "Orifice Type"
+        '
+        'OPT_OrificeType_Sharp
+        '
+        Me.OPT_OrificeType_Sharp.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_OrificeType_Sharp.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_OrificeType_Sharp.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_OrificeType_Sharp.Location = New System.Drawing.Point(16, 18)
+        Me.OPT_OrificeType_Sharp.Name = "OPT_OrificeType_Sharp"
+        Me.OPT_OrificeType_Sharp.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_OrificeType_Sharp.Size = New System.Drawing.Size(120, 18)
+        Me.OPT_OrificeType_Sharp.TabIndex = 0
+        Me.OPT_OrificeType_Sharp.TabStop = True
+        Me.OPT_OrificeType_Sharp.Tag = "0"
+        Me.OPT_OrificeType_Sharp.Text = "Sharp-Ed&ged"
+        Me.OPT_OrificeType_Sharp.UseVisualStyleBackColor = False
+        '
+        'OPT_OrificeType_Round
+        '
+        Me.OPT_OrificeType_Round.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_OrificeType_Round.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_OrificeType_Round.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_OrificeType_Round.Location = New System.Drawing.Point(16, 36)
+        Me.OPT_OrificeType_Round.Name = "OPT_OrificeType_Round"
+        Me.OPT_OrificeType_Round.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_OrificeType_Round.Size = New System.Drawing.Size(120, 18)
+        Me.OPT_OrificeType_Round.TabIndex = 1
+        Me.OPT_OrificeType_Round.TabStop = True
+        Me.OPT_OrificeType_Round.Tag = "1"
+        Me.OPT_OrificeType_Round.Text = "Rou&nd-Edged"
+        Me.OPT_OrificeType_Round.UseVisualStyleBackColor = False
+        '
+        'OPT_OrificeType_User
+        '
+        Me.OPT_OrificeType_User.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_OrificeType_User.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_OrificeType_User.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_OrificeType_User.Location = New System.Drawing.Point(16, 54)
+        Me.OPT_OrificeType_User.Name = "OPT_OrificeType_User"
+        Me.OPT_OrificeType_User.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_OrificeType_User.Size = New System.Drawing.Size(120, 18)
+        Me.OPT_OrificeType_User.TabIndex = 2
+        Me.OPT_OrificeType_User.TabStop = True
+        Me.OPT_OrificeType_User.Tag = "2"
+        Me.OPT_OrificeType_User.Text = "&User Specified"
+        Me.OPT_OrificeType_User.UseVisualStyleBackColor = False
+        '
+        'FRM_LossModel
+        '
+        Me.FRM_LossModel.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_LossModel.Controls.Add(Me.OPT_Loss_Cd_Inline)
+        Me.FRM_LossModel.Controls.Add(Me.BTN_Constants)
+        Me.FRM_LossModel.Controls.Add(Me.OPT_Loss_ResistanceCurve)
+        Me.FRM_LossModel.Controls.Add(Me.OPT_Loss_KConstant)
+        Me.FRM_LossModel.Controls.Add(Me.OPT_Loss_Cd)
+        Me.FRM_LossModel.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_LossModel.Location = New System.Drawing.Point(14, 93)
+        Me.FRM_LossModel.Name = "FRM_LossModel"
+        Me.FRM_LossModel.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_LossModel.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_LossModel.Size = New System.Drawing.Size(168, 136)
+        Me.FRM_LossModel.TabIndex = 1
+        Me.FRM_LossModel.TabStop = False
+        Me.FRM_LossModel.Text = "Loss Model"
+        '
+        'OPT_Loss_Cd_Inline
+        '
+        Me.OPT_Loss_Cd_Inline.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_Loss_Cd_Inline.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_Loss_Cd_Inline.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_Loss_Cd_Inline.Location = New System.Drawing.Point(15, 39)
+        Me.OPT_Loss_Cd_Inline.Name = "OPT_Loss_Cd_Inline"
+        Me.OPT_Loss_Cd_Inline.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_Loss_Cd_Inline.Size = New System.Drawing.Size(140, 19)
+        Me.OPT_Loss_Cd_Inline.TabIndex = 4
+        Me.OPT_Loss_Cd_Inline.TabStop = True
+        Me.OPT_Loss_Cd_Inline.Tag = "0"
+        Me.OPT_Loss_Cd_Inline.Text = "C&d (Inline)"
+        Me.OPT_Loss_Cd_Inline.UseVisualStyleBackColor = False
+        '
+        'BTN_Constants
+        '
+        Me.BTN_Constants.AutoSize = True
+        Me.BTN_Constants.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_Constants.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_Constants.Enabled = False
+        Me.BTN_Constants.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_Constants.Location = New System.Drawing.Point(13, 106)
+        Me.BTN_Constants.Name = "BTN_Constants"
+        Me.BTN_Constants.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_Constants.Size = New System.Drawing.Size(139, 27)
+        Me.BTN_Constants.TabIndex = 3
+        Me.BTN_Constants.Text = "Enter Cur&ve Data..."
+        Me.BTN_Constants.UseVisualStyleBackColor = False
+        '
+        'OPT_Loss_ResistanceCurve
+        '
+        Me.OPT_Loss_ResistanceCurve.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_Loss_ResistanceCurve.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_Loss_ResistanceCurve.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_Loss_ResistanceCurve.Location = New System.Drawing.Point(15, 81)
+        Me.OPT_Loss_ResistanceCurve.Name = "OPT_Loss_ResistanceCurve"
+        Me.OPT_Loss_ResistanceCurve.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_Loss_ResistanceCurve.Size = New System.Drawing.Size(137, 19)
+        Me.OPT_Loss_ResistanceCurve.TabIndex = 2
+        Me.OPT_Loss_ResistanceCurve.TabStop = True
+        Me.OPT_Loss_ResistanceCurve.Tag = "3"
+        Me.OPT_Loss_ResistanceCurve.Text = "&Resistance Curve"
+        Me.OPT_Loss_ResistanceCurve.UseVisualStyleBackColor = False
+        '
+        'OPT_Loss_KConstant
+        '
+        Me.OPT_Loss_KConstant.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_Loss_KConstant.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_Loss_KConstant.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_Loss_KConstant.Location = New System.Drawing.Point(15, 60)
+        Me.OPT_Loss_KConstant.Name = "OPT_Loss_KConstant"
+        Me.OPT_Loss_KConstant.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_Loss_KConstant.Size = New System.Drawing.Size(139, 19)
+        Me.OPT_Loss_KConstant.TabIndex = 1
+        Me.OPT_Loss_KConstant.TabStop = True
+        Me.OPT_Loss_KConstant.Tag = "1"
+        Me.OPT_Loss_KConstant.Text = "K &Factor"
+        Me.OPT_Loss_KConstant.UseVisualStyleBackColor = False
+        '
+        'OPT_Loss_Cd
+        '
+        Me.OPT_Loss_Cd.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_Loss_Cd.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_Loss_Cd.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_Loss_Cd.Location = New System.Drawing.Point(15, 18)
+        Me.OPT_Loss_Cd.Name = "OPT_Loss_Cd"
+        Me.OPT_Loss_Cd.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_Loss_Cd.Size = New System.Drawing.Size(140, 19)
+        Me.OPT_Loss_Cd.TabIndex = 0
+        Me.OPT_Loss_Cd.TabStop = True
+        Me.OPT_Loss_Cd.Tag = "0"
+        Me.OPT_Loss_Cd.Text = "C&d (Discharge Coeff.)"
+        Me.OPT_Loss_Cd.UseVisualStyleBackColor = False
+        '
+        'TXT_Loss
+        '
+        Me.TXT_Loss.AcceptsReturn = True
+        Me.TXT_Loss.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_Loss.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_Loss.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_Loss.Location = New System.Drawing.Point(232, 198)
+        Me.TXT_Loss.MaxLength = 0
+        Me.TXT_Loss.Name = "TXT_Loss"
+        Me.TXT_Loss.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_Loss.Size = New System.Drawing.Size(67, 23)
+        Me.TXT_Loss.TabIndex = 6
+        '
+        'TAB_Curve
+        '
+        Me.TAB_Curve.Alignment = System.Windows.Forms.TabAlignment.Bottom
+        Me.TAB_Curve.Controls.Add(Me.TAB_Curve_LossMultipliers)
+        Me.TAB_Curve.Controls.Add(Me.TAB_Curve_Graph)
+        Me.TAB_Curve.Controls.Add(Me.TAB_Curve_ParametersAndConstants)
+        Me.TAB_Curve.HeaderLocation = DevExpress.XtraTab.TabHeaderLocation.Bottom
+        Me.TAB_Curve.ImageList = Nothing
+        Me.TAB_Curve.Location = New System.Drawing.Point(406, 7)
+        Me.TAB_Curve.Name = "TAB_Curve"
+        Me.TAB_Curve.SelectedIndex = 0
+        Me.TAB_Curve.SelectedTab = Me.TAB_Curve_LossMultipliers
+        Me.TAB_Curve.SelectedTabPage = Me.TAB_Curve_LossMultipliers
+        Me.TAB_Curve.ShowTabHeader = DevExpress.Utils.DefaultBoolean.[True]
+        Me.TAB_Curve.ShowTabs = True
+        Me.TAB_Curve.Size = New System.Drawing.Size(353, 266)
+        Me.TAB_Curve.TabIndex = 10
+        Me.TAB_Curve.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.TAB_Curve_LossMultipliers, Me.TAB_Curve_Graph, Me.TAB_Curve_ParametersAndConstants})
+        Me.TAB_Curve.TabsSpacing = 0
+        '
+        'TAB_Curve_LossMultipliers
+        '
+        Me.TAB_Curve_LossMultipliers.Appearance.PageClient.BackColor = System.Drawing.SystemColors.Control
+        Me.TAB_Curve_LossMultipliers.Appearance.PageClient.Options.UseBackColor = True
+        Me.TAB_Curve_LossMultipliers.Controls.Add(Me.BTN_ScaleMultiplier)
+        Me.TAB_Curve_LossMultipliers.Controls.Add(Me.Panel1)
+        Me.TAB_Curve_LossMultipliers.Controls.Add(Me.BTN_GetNominalID)
+        Me.TAB_Curve_LossMultipliers.Name = "TAB_Curve_LossMultipliers"
+        Me.TAB_Curve_LossMultipliers.Size = New System.Drawing.Size(351, 235)
+        Me.TAB_Curve_LossMultipliers.TabVisible = True
+        Me.TAB_Curve_LossMultipliers.Text = "Loss &Multipliers"
+        '
+        'BTN_ScaleMultiplier
+        '
+        Me.BTN_ScaleMultiplier.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_ScaleMultiplier.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_ScaleMultiplier.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_ScaleMultiplier.Location = New System.Drawing.Point(56, 87)
+        Me.BTN_ScaleMultiplier.Name = "BTN_ScaleMultiplier"
+        Me.BTN_ScaleMultiplier.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_ScaleMultiplier.Size = New System.Drawing.Size(52, 9)
+        Me.BTN_ScaleMultiplier.TabIndex = 4
+        Me.BTN_ScaleMultiplier.Text = "Ca&lculate Multipliers"
+        Me.BTN_ScaleMultiplier.UseVisualStyleBackColor = False
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.SystemColors.Control
+        Me.Panel1.Controls.Add(Me.BTN_EditLossGrid)
+        Me.Panel1.Controls.Add(Me.LBL_MultiplierDiameterUnits)
+        Me.Panel1.Controls.Add(Me.GRD_LossMultiplier)
+        Me.Panel1.Controls.Add(Me.LBL_OptionalColor)
+        Me.Panel1.Controls.Add(Me.CMB_MultiplierDiameterUnits)
+        Me.Panel1.Controls.Add(Me.TXT_Check)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(439, 294)
+        Me.Panel1.TabIndex = 3
+        '
+        'BTN_EditLossGrid
+        '
+        Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
+        Me.BTN_EditLossGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BTN_EditLossGrid.Location = New System.Drawing.Point(254, 180)
+        Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"
+        Me.BTN_EditLossGrid.Size = New System.Drawing.Size(90, 23)
+        Me.BTN_EditLossGrid.SplitMenu = Nothing
+        Me.BTN_EditLossGrid.SplitMenuStrip = Me.mEditGrid
+        Me.BTN_EditLossGrid.TabIndex = 155
+        Me.BTN_EditLossGrid.Text = "          Edit Table"
+        Me.BTN_EditLossGrid.UseVisualStyleBackColor = True
+        '
+        'mEditGrid
+        '
+        Me.mEditGrid.ImageScalingSize = New System.Drawing.Size(20, 20)
+        Me.mEditGrid.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mPaste, Me.mClear, Me.mImport, Me.mCopy, Me.ToolStripSeparator1, Me.mChangeMaxDataPoints})
+        Me.mEditGrid.Name = "ContextMenuStrip1"
+        Me.mEditGrid.Size = New System.Drawing.Size(350, 140)
+        '
+        'mPaste
+        '
+        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Name = "mPaste"
+        Me.mPaste.Size = New System.Drawing.Size(349, 26)
+        Me.mPaste.Text = "&Paste"
+        '
+        'mClear
+        '
+        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Name = "mClear"
+        Me.mClear.Size = New System.Drawing.Size(349, 26)
+        Me.mClear.Text = "Clear All Data"
+        '
+        'mImport
+        '
+        Me.mImport.Name = "mImport"
+        Me.mImport.Size = New System.Drawing.Size(349, 26)
+        Me.mImport.Text = "Import From File..."
+        '
+        'mCopy
+        '
+        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Name = "mCopy"
+        Me.mCopy.Size = New System.Drawing.Size(349, 26)
+        Me.mCopy.Text = "C&opy to Clipboard"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(346, 6)
+        '
+        'mChangeMaxDataPoints
+        '
+        Me.mChangeMaxDataPoints.Name = "mChangeMaxDataPoints"
+        Me.mChangeMaxDataPoints.Size = New System.Drawing.Size(349, 26)
+        Me.mChangeMaxDataPoints.Text = "Change Maximum Allowed Data Points..."
+        '
+        'LBL_MultiplierDiameterUnits
+        '
+        Me.LBL_MultiplierDiameterUnits.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_MultiplierDiameterUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_MultiplierDiameterUnits.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_MultiplierDiameterUnits.Location = New System.Drawing.Point(8, 167)
+        Me.LBL_MultiplierDiameterUnits.Name = "LBL_MultiplierDiameterUnits"
+        Me.LBL_MultiplierDiameterUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_MultiplierDiameterUnits.Size = New System.Drawing.Size(79, 15)
+        Me.LBL_MultiplierDiameterUnits.TabIndex = 0
+        Me.LBL_MultiplierDiameterUnits.Text = "Diameter Units:"
+        '
+        'GRD_LossMultiplier
+        '
+        Me.GRD_LossMultiplier.ColumnInfo = "10,1,0,0,0,100,Columns:"
+        Me.GRD_LossMultiplier.ExtendLastCol = True
+        Me.GRD_LossMultiplier.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.GRD_LossMultiplier.GridColorFixed = System.Drawing.SystemColors.ControlDark
+        Me.GRD_LossMultiplier.Location = New System.Drawing.Point(8, 6)
+        Me.GRD_LossMultiplier.Name = "GRD_LossMultiplier"
+        Me.GRD_LossMultiplier.NodeClosedPicture = Nothing
+        Me.GRD_LossMultiplier.NodeOpenPicture = Nothing
+        Me.GRD_LossMultiplier.OutlineCol = -1
+        Me.GRD_LossMultiplier.Size = New System.Drawing.Size(322, 152)
+        Me.GRD_LossMultiplier.StyleInfo = resources.GetString("GRD_LossMultiplier.StyleInfo")
+        Me.GRD_LossMultiplier.TabIndex = 62
+        Me.GRD_LossMultiplier.TreeColor = System.Drawing.Color.DarkGray
+        '
+        'LBL_OptionalColor
+        '
+        Me.LBL_OptionalColor.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.LBL_OptionalColor.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.LBL_OptionalColor.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_OptionalColor.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.LBL_OptionalColor.Location = New System.Drawing.Point(254, 162)
+        Me.LBL_OptionalColor.Name = "LBL_OptionalColor"
+        Me.LBL_OptionalColor.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_OptionalColor.Size = New System.Drawing.Size(89, 15)
+        Me.LBL_OptionalColor.TabIndex = 2
+        Me.LBL_OptionalColor.Text = "Optional Data"
+        Me.LBL_OptionalColor.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'CMB_MultiplierDiameterUnits
+        '
+        Me.CMB_MultiplierDiameterUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_MultiplierDiameterUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_MultiplierDiameterUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_MultiplierDiameterUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_MultiplierDiameterUnits.Location = New System.Drawing.Point(90, 164)
+        Me.CMB_MultiplierDiameterUnits.Name = "CMB_MultiplierDiameterUnits"
+        Me.CMB_MultiplierDiameterUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_MultiplierDiameterUnits.Size = New System.Drawing.Size(87, 25)
+        Me.CMB_MultiplierDiameterUnits.TabIndex = 1
+        '
+        'TXT_Check
+        '
+        Me.TXT_Check.AcceptsReturn = True
+        Me.TXT_Check.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_Check.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_Check.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_Check.Location = New System.Drawing.Point(8, 185)
+        Me.TXT_Check.MaxLength = 0
+        Me.TXT_Check.Name = "TXT_Check"
+        Me.TXT_Check.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_Check.Size = New System.Drawing.Size(49, 23)
+        Me.TXT_Check.TabIndex = 64
+        Me.TXT_Check.Visible = False
+        '
+        'BTN_GetNominalID
+        '
+        Me.BTN_GetNominalID.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_GetNominalID.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_GetNominalID.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_GetNominalID.Location = New System.Drawing.Point(1, 87)
+        Me.BTN_GetNominalID.Name = "BTN_GetNominalID"
+        Me.BTN_GetNominalID.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_GetNominalID.Size = New System.Drawing.Size(53, 9)
+        Me.BTN_GetNominalID.TabIndex = 3
+        Me.BTN_GetNominalID.Text = "Get Nominal D&iameter..."
+        Me.BTN_GetNominalID.UseVisualStyleBackColor = False
+        '
+        'TAB_Curve_Graph
+        '
+        Me.TAB_Curve_Graph.Appearance.PageClient.BackColor = System.Drawing.SystemColors.Control
+        Me.TAB_Curve_Graph.Appearance.PageClient.Options.UseBackColor = True
+        Me.TAB_Curve_Graph.Controls.Add(Me.Panel2)
+        Me.TAB_Curve_Graph.Name = "TAB_Curve_Graph"
+        Me.TAB_Curve_Graph.Size = New System.Drawing.Size(351, 235)
+        Me.TAB_Curve_Graph.TabVisible = True
+        Me.TAB_Curve_Graph.Text = "&Graph"
+        '
+        'Panel2
+        '
+        Me.Panel2.BackColor = System.Drawing.SystemColors.Control
+        Me.Panel2.Controls.Add(Me.GRA_Curve)
+        Me.Panel2.Controls.Add(Me.LBL_MaxAxis)
+        Me.Panel2.Controls.Add(Me.TXT_MaxAxisValue)
+        Me.Panel2.Controls.Add(Me.BTN_UpdateGraph)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel2.Location = New System.Drawing.Point(0, 0)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(351, 235)
+        Me.Panel2.TabIndex = 11
+        '
+        'GRA_Curve
+        '
+        Me.GRA_Curve.AutoLayout = False
+        Me.GRA_Curve.BackColor = System.Drawing.SystemColors.Window
+        Me.GRA_Curve.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.GRA_Curve.Legend.Name = "Default Legend"
+        Me.GRA_Curve.Location = New System.Drawing.Point(5, 29)
+        Me.GRA_Curve.Name = "GRA_Curve"
+        Me.GRA_Curve.SeriesSerializable = New DevExpress.XtraCharts.Series(-1) {}
+        Me.GRA_Curve.Size = New System.Drawing.Size(330, 181)
+        Me.GRA_Curve.TabIndex = 3
+        ChartTitle1.Text = ""
+        ChartTitle1.TitleID = 0
+        ChartTitle2.Text = ""
+        ChartTitle2.TitleID = 1
+        ChartTitle3.Text = ""
+        ChartTitle3.TitleID = 2
+        ChartTitle4.Text = ""
+        ChartTitle4.TitleID = 3
+        ChartTitle5.Text = ""
+        ChartTitle5.TitleID = 4
+        ChartTitle6.Text = ""
+        ChartTitle6.TitleID = 5
+        ChartTitle7.Text = ""
+        ChartTitle7.TitleID = 6
+        Me.GRA_Curve.Titles.AddRange(New DevExpress.XtraCharts.ChartTitle() {ChartTitle1, ChartTitle2, ChartTitle3, ChartTitle4, ChartTitle5, ChartTitle6, ChartTitle7})
+        '
+        'LBL_MaxAxis
+        '
+        Me.LBL_MaxAxis.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_MaxAxis.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_MaxAxis.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_MaxAxis.Location = New System.Drawing.Point(23, 7)
+        Me.LBL_MaxAxis.Name = "LBL_MaxAxis"
+        Me.LBL_MaxAxis.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_MaxAxis.Size = New System.Drawing.Size(101, 13)
+        Me.LBL_MaxAxis.TabIndex = 0
+        Me.LBL_MaxAxis.Text = "Max &X-Axis Value:"
+        Me.LBL_MaxAxis.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'TXT_MaxAxisValue
+        '
+        Me.TXT_MaxAxisValue.AcceptsReturn = True
+        Me.TXT_MaxAxisValue.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_MaxAxisValue.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_MaxAxisValue.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_MaxAxisValue.Location = New System.Drawing.Point(125, 4)
+        Me.TXT_MaxAxisValue.MaxLength = 0
+        Me.TXT_MaxAxisValue.Name = "TXT_MaxAxisValue"
+        Me.TXT_MaxAxisValue.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_MaxAxisValue.Size = New System.Drawing.Size(61, 23)
+        Me.TXT_MaxAxisValue.TabIndex = 1
+        '
+        'BTN_UpdateGraph
+        '
+        Me.BTN_UpdateGraph.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_UpdateGraph.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_UpdateGraph.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_UpdateGraph.Location = New System.Drawing.Point(194, 2)
+        Me.BTN_UpdateGraph.Name = "BTN_UpdateGraph"
+        Me.BTN_UpdateGraph.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_UpdateGraph.Size = New System.Drawing.Size(102, 23)
+        Me.BTN_UpdateGraph.TabIndex = 2
+        Me.BTN_UpdateGraph.Text = "Up&date Graph"
+        Me.BTN_UpdateGraph.UseVisualStyleBackColor = False
+        '
+        'TAB_Curve_ParametersAndConstants
+        '
+        Me.TAB_Curve_ParametersAndConstants.Appearance.PageClient.BackColor = System.Drawing.SystemColors.Control
+        Me.TAB_Curve_ParametersAndConstants.Appearance.PageClient.Options.UseBackColor = True
+        Me.TAB_Curve_ParametersAndConstants.Controls.Add(Me.Panel3)
+        Me.TAB_Curve_ParametersAndConstants.Name = "TAB_Curve_ParametersAndConstants"
+        Me.TAB_Curve_ParametersAndConstants.Size = New System.Drawing.Size(351, 235)
+        Me.TAB_Curve_ParametersAndConstants.TabVisible = True
+        Me.TAB_Curve_ParametersAndConstants.Text = "Parameter&s and Constants"
+        '
+        'Panel3
+        '
+        Me.Panel3.BackColor = System.Drawing.SystemColors.Control
+        Me.Panel3.Controls.Add(Me.IMG_Equation)
+        Me.Panel3.Controls.Add(Me.GRD_Constants)
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel3.Location = New System.Drawing.Point(0, 0)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(351, 235)
+        Me.Panel3.TabIndex = 12
+        '
+        'IMG_Equation
+        '
+        Me.IMG_Equation.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.IMG_Equation.Cursor = System.Windows.Forms.Cursors.Default
+        Me.IMG_Equation.Location = New System.Drawing.Point(10, 10)
+        Me.IMG_Equation.Name = "IMG_Equation"
+        Me.IMG_Equation.Size = New System.Drawing.Size(162, 22)
+        Me.IMG_Equation.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
+        Me.IMG_Equation.TabIndex = 0
+        Me.IMG_Equation.TabStop = False
+        '
+        'GRD_Constants
+        '
+        Me.GRD_Constants.Cols = 2
+        Me.GRD_Constants.ColumnInfo = "2,1,0,0,0,100,Columns:"
+        Me.GRD_Constants.DrawMode = C1.Win.C1FlexGrid.DrawModeEnum.OwnerDraw
+        Me.GRD_Constants.Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDKbdMouse
+        Me.GRD_Constants.ExtendLastCol = True
+        Me.GRD_Constants.FixedRows = 0
+        Me.GRD_Constants.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.GRD_Constants.GridColorFixed = System.Drawing.SystemColors.ControlDark
+        Me.GRD_Constants.HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never
+        Me.GRD_Constants.Location = New System.Drawing.Point(10, 47)
+        Me.GRD_Constants.Name = "GRD_Constants"
+        Me.GRD_Constants.NodeClosedPicture = Nothing
+        Me.GRD_Constants.NodeOpenPicture = Nothing
+        Me.GRD_Constants.OutlineCol = -1
+        Me.GRD_Constants.ShowButtons = C1.Win.C1FlexGrid.ShowButtonsEnum.Always
+        Me.GRD_Constants.ShowSortPosition = C1.Win.C1FlexGrid.ShowSortPositionEnum.None
+        Me.GRD_Constants.Size = New System.Drawing.Size(316, 158)
+        Me.GRD_Constants.StyleInfo = resources.GetString("GRD_Constants.StyleInfo")
+        Me.GRD_Constants.TabIndex = 74
+        Me.GRD_Constants.TreeColor = System.Drawing.Color.DarkGray
+        '
+        'LBL_Loss
+        '
+        Me.LBL_Loss.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_Loss.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_Loss.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_Loss.Location = New System.Drawing.Point(195, 200)
+        Me.LBL_Loss.Name = "LBL_Loss"
+        Me.LBL_Loss.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_Loss.Size = New System.Drawing.Size(33, 15)
+        Me.LBL_Loss.TabIndex = 5
+        Me.LBL_Loss.Text = "Cd:"
+        '
+        'FRM_ExitOrifice
+        '
+        Me.FRM_ExitOrifice.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_ExitOrifice.Controls.Add(Me.TXT_BackPressure)
+        Me.FRM_ExitOrifice.Controls.Add(Me.CMB_BackPressureUnits)
+        Me.FRM_ExitOrifice.Controls.Add(Me.OPT_BackPressureType_Pressure)
+        Me.FRM_ExitOrifice.Controls.Add(Me.CMB_BackTemperatureUnits)
+        Me.FRM_ExitOrifice.Controls.Add(Me.TXT_BackTemperature)
+        Me.FRM_ExitOrifice.Controls.Add(Me.LBL_BackPressure)
+        Me.FRM_ExitOrifice.Controls.Add(Me.LBL_BackTemperature)
+        Me.FRM_ExitOrifice.Controls.Add(Me.OPT_BackPressureType_Head)
+        Me.FRM_ExitOrifice.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_ExitOrifice.Location = New System.Drawing.Point(192, 285)
+        Me.FRM_ExitOrifice.Name = "FRM_ExitOrifice"
+        Me.FRM_ExitOrifice.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_ExitOrifice.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_ExitOrifice.Size = New System.Drawing.Size(369, 69)
+        Me.FRM_ExitOrifice.TabIndex = 8
+        Me.FRM_ExitOrifice.TabStop = False
+        '
+        'TXT_BackPressure
+        '
+        Me.TXT_BackPressure.AcceptsReturn = True
+        Me.TXT_BackPressure.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_BackPressure.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_BackPressure.Enabled = False
+        Me.TXT_BackPressure.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_BackPressure.Location = New System.Drawing.Point(195, 17)
+        Me.TXT_BackPressure.MaxLength = 0
+        Me.TXT_BackPressure.Name = "TXT_BackPressure"
+        Me.TXT_BackPressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_BackPressure.Size = New System.Drawing.Size(61, 23)
+        Me.TXT_BackPressure.TabIndex = 2
+        '
+        'CMB_BackPressureUnits
+        '
+        Me.CMB_BackPressureUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_BackPressureUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_BackPressureUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_BackPressureUnits.Enabled = False
+        Me.CMB_BackPressureUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_BackPressureUnits.Location = New System.Drawing.Point(261, 17)
+        Me.CMB_BackPressureUnits.Name = "CMB_BackPressureUnits"
+        Me.CMB_BackPressureUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_BackPressureUnits.Size = New System.Drawing.Size(96, 25)
+        Me.CMB_BackPressureUnits.TabIndex = 3
+        '
+        'OPT_BackPressureType_Pressure
+        '
+        Me.OPT_BackPressureType_Pressure.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_BackPressureType_Pressure.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_BackPressureType_Pressure.Enabled = False
+        Me.OPT_BackPressureType_Pressure.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_BackPressureType_Pressure.Location = New System.Drawing.Point(12, 41)
+        Me.OPT_BackPressureType_Pressure.Name = "OPT_BackPressureType_Pressure"
+        Me.OPT_BackPressureType_Pressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_BackPressureType_Pressure.Size = New System.Drawing.Size(79, 19)
+        Me.OPT_BackPressureType_Pressure.TabIndex = 4
+        Me.OPT_BackPressureType_Pressure.TabStop = True
+        Me.OPT_BackPressureType_Pressure.Tag = "1"
+        Me.OPT_BackPressureType_Pressure.Text = "Pre&ssu&re"
+        Me.OPT_BackPressureType_Pressure.UseVisualStyleBackColor = False
+        '
+        'CMB_BackTemperatureUnits
+        '
+        Me.CMB_BackTemperatureUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_BackTemperatureUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_BackTemperatureUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_BackTemperatureUnits.Enabled = False
+        Me.CMB_BackTemperatureUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_BackTemperatureUnits.Location = New System.Drawing.Point(262, 41)
+        Me.CMB_BackTemperatureUnits.Name = "CMB_BackTemperatureUnits"
+        Me.CMB_BackTemperatureUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_BackTemperatureUnits.Size = New System.Drawing.Size(96, 25)
+        Me.CMB_BackTemperatureUnits.TabIndex = 7
+        '
+        'TXT_BackTemperature
+        '
+        Me.TXT_BackTemperature.AcceptsReturn = True
+        Me.TXT_BackTemperature.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_BackTemperature.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_BackTemperature.Enabled = False
+        Me.TXT_BackTemperature.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_BackTemperature.Location = New System.Drawing.Point(195, 41)
+        Me.TXT_BackTemperature.MaxLength = 0
+        Me.TXT_BackTemperature.Name = "TXT_BackTemperature"
+        Me.TXT_BackTemperature.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_BackTemperature.Size = New System.Drawing.Size(61, 23)
+        Me.TXT_BackTemperature.TabIndex = 6
+        '
+        'LBL_BackPressure
+        '
+        Me.LBL_BackPressure.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_BackPressure.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_BackPressure.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_BackPressure.Location = New System.Drawing.Point(104, 23)
+        Me.LBL_BackPressure.Name = "LBL_BackPressure"
+        Me.LBL_BackPressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_BackPressure.Size = New System.Drawing.Size(97, 14)
+        Me.LBL_BackPressure.TabIndex = 1
+        Me.LBL_BackPressure.Text = "Ex&it Pressure:"
+        '
+        'LBL_BackTemperature
+        '
+        Me.LBL_BackTemperature.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_BackTemperature.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_BackTemperature.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_BackTemperature.Location = New System.Drawing.Point(104, 44)
+        Me.LBL_BackTemperature.Name = "LBL_BackTemperature"
+        Me.LBL_BackTemperature.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_BackTemperature.Size = New System.Drawing.Size(97, 16)
+        Me.LBL_BackTemperature.TabIndex = 5
+        Me.LBL_BackTemperature.Text = "Ex&it Temperature:"
+        '
+        'OPT_BackPressureType_Head
+        '
+        Me.OPT_BackPressureType_Head.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_BackPressureType_Head.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_BackPressureType_Head.Enabled = False
+        Me.OPT_BackPressureType_Head.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_BackPressureType_Head.Location = New System.Drawing.Point(12, 17)
+        Me.OPT_BackPressureType_Head.Name = "OPT_BackPressureType_Head"
+        Me.OPT_BackPressureType_Head.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_BackPressureType_Head.Size = New System.Drawing.Size(86, 26)
+        Me.OPT_BackPressureType_Head.TabIndex = 0
+        Me.OPT_BackPressureType_Head.TabStop = True
+        Me.OPT_BackPressureType_Head.Tag = "0"
+        Me.OPT_BackPressureType_Head.Text = "H&ead (HGL)"
+        Me.OPT_BackPressureType_Head.UseVisualStyleBackColor = False
+        '
+        'TAB_Optional
+        '
+        Me.TAB_Optional.Appearance.PageClient.BackColor = System.Drawing.SystemColors.Control
+        Me.TAB_Optional.Appearance.PageClient.Options.UseBackColor = True
+        Me.TAB_Optional.Controls.Add(Me._FRM_TabFolder_1)
+        Me.TAB_Optional.Name = "TAB_Optional"
+        Me.TAB_Optional.Size = New System.Drawing.Size(771, 378)
+        Me.TAB_Optional.TabVisible = True
+        Me.TAB_Optional.Text = "O&ptional"
+        '
+        '_FRM_TabFolder_1
+        '
+        Me._FRM_TabFolder_1.BackColor = System.Drawing.SystemColors.Control
+        Me._FRM_TabFolder_1.Controls.Add(Me.LBL_GasVentWarning)
+        Me._FRM_TabFolder_1.Controls.Add(Me.FRM_FillingDrainingVentProperties)
+        Me._FRM_TabFolder_1.Controls.Add(Me.LBL_LayersInfoHelp)
+        Me._FRM_TabFolder_1.Controls.Add(Me.FRM_Display)
+        Me._FRM_TabFolder_1.Controls.Add(Me.FRM_InitialPressure)
+        Me._FRM_TabFolder_1.Controls.Add(Me.FRM_Design)
+        Me._FRM_TabFolder_1.Controls.Add(Me.FRM_Icon)
+        Me._FRM_TabFolder_1.Cursor = System.Windows.Forms.Cursors.Default
+        Me._FRM_TabFolder_1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_TabFolder_1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._FRM_TabFolder_1.Location = New System.Drawing.Point(0, 0)
+        Me._FRM_TabFolder_1.Name = "_FRM_TabFolder_1"
+        Me._FRM_TabFolder_1.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._FRM_TabFolder_1.Size = New System.Drawing.Size(964, 473)
+        Me._FRM_TabFolder_1.TabIndex = 0
+        Me._FRM_TabFolder_1.Text = "Frame1"
+        '
+        'LBL_GasVentWarning
+        '
+        Me.LBL_GasVentWarning.ForeColor = System.Drawing.Color.Blue
+        Me.LBL_GasVentWarning.LinkArea = New System.Windows.Forms.LinkArea(93, 4)
+        Me.LBL_GasVentWarning.Location = New System.Drawing.Point(14, 270)
+        Me.LBL_GasVentWarning.Name = "LBL_GasVentWarning"
+        Me.LBL_GasVentWarning.Size = New System.Drawing.Size(267, 42)
+        Me.LBL_GasVentWarning.TabIndex = 21
+        Me.LBL_GasVentWarning.Text = "Gas Vent Properties are only used when the Exit option is selected."
+        Me.LBL_GasVentWarning.UseCompatibleTextRendering = True
+        Me.LBL_GasVentWarning.Visible = False
+        '
+        'FRM_FillingDrainingVentProperties
+        '
+        Me.FRM_FillingDrainingVentProperties.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_FillingDrainingVentProperties.Controls.Add(Me.LBL_FillingDrainingGasTemperature)
+        Me.FRM_FillingDrainingVentProperties.Controls.Add(Me.TXT_FillingDrainingGasTemperature)
+        Me.FRM_FillingDrainingVentProperties.Controls.Add(Me.CMB_FillingDrainingGasTemperatureUnits)
+        Me.FRM_FillingDrainingVentProperties.Controls.Add(Me.LBL_FillingDrainingGasCdA)
+        Me.FRM_FillingDrainingVentProperties.Controls.Add(Me.CHK_FillingDrainingVentProperties)
+        Me.FRM_FillingDrainingVentProperties.Controls.Add(Me.TXT_FillingDrainingGasCdA)
+        Me.FRM_FillingDrainingVentProperties.Controls.Add(Me.CMB_FillingDrainingGasCdAUnits)
+        Me.FRM_FillingDrainingVentProperties.ForeColor = System.Drawing.Color.Cornsilk
+        Me.FRM_FillingDrainingVentProperties.Location = New System.Drawing.Point(14, 242)
+        Me.FRM_FillingDrainingVentProperties.Name = "FRM_FillingDrainingVentProperties"
+        Me.FRM_FillingDrainingVentProperties.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_FillingDrainingVentProperties.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_FillingDrainingVentProperties.Size = New System.Drawing.Size(288, 96)
+        Me.FRM_FillingDrainingVentProperties.TabIndex = 20
+        Me.FRM_FillingDrainingVentProperties.TabStop = False
+        '
+        'LBL_FillingDrainingGasTemperature
+        '
+        Me.LBL_FillingDrainingGasTemperature.AutoSize = True
+        Me.LBL_FillingDrainingGasTemperature.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_FillingDrainingGasTemperature.Location = New System.Drawing.Point(13, 60)
+        Me.LBL_FillingDrainingGasTemperature.Name = "LBL_FillingDrainingGasTemperature"
+        Me.LBL_FillingDrainingGasTemperature.Size = New System.Drawing.Size(94, 17)
+        Me.LBL_FillingDrainingGasTemperature.TabIndex = 6
+        Me.LBL_FillingDrainingGasTemperature.Text = "Temperature:"
+        '
+        'TXT_FillingDrainingGasTemperature
+        '
+        Me.TXT_FillingDrainingGasTemperature.AcceptsReturn = True
+        Me.TXT_FillingDrainingGasTemperature.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_FillingDrainingGasTemperature.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_FillingDrainingGasTemperature.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_FillingDrainingGasTemperature.Location = New System.Drawing.Point(110, 57)
+        Me.TXT_FillingDrainingGasTemperature.MaxLength = 0
+        Me.TXT_FillingDrainingGasTemperature.Name = "TXT_FillingDrainingGasTemperature"
+        Me.TXT_FillingDrainingGasTemperature.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_FillingDrainingGasTemperature.Size = New System.Drawing.Size(67, 23)
+        Me.TXT_FillingDrainingGasTemperature.TabIndex = 4
+        '
+        'CMB_FillingDrainingGasTemperatureUnits
+        '
+        Me.CMB_FillingDrainingGasTemperatureUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_FillingDrainingGasTemperatureUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_FillingDrainingGasTemperatureUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_FillingDrainingGasTemperatureUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_FillingDrainingGasTemperatureUnits.Location = New System.Drawing.Point(183, 55)
+        Me.CMB_FillingDrainingGasTemperatureUnits.Name = "CMB_FillingDrainingGasTemperatureUnits"
+        Me.CMB_FillingDrainingGasTemperatureUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_FillingDrainingGasTemperatureUnits.Size = New System.Drawing.Size(96, 25)
+        Me.CMB_FillingDrainingGasTemperatureUnits.TabIndex = 5
+        '
+        'LBL_FillingDrainingGasCdA
+        '
+        Me.LBL_FillingDrainingGasCdA.AutoSize = True
+        Me.LBL_FillingDrainingGasCdA.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_FillingDrainingGasCdA.Location = New System.Drawing.Point(13, 31)
+        Me.LBL_FillingDrainingGasCdA.Name = "LBL_FillingDrainingGasCdA"
+        Me.LBL_FillingDrainingGasCdA.Size = New System.Drawing.Size(68, 17)
+        Me.LBL_FillingDrainingGasCdA.TabIndex = 3
+        Me.LBL_FillingDrainingGasCdA.Text = "Gas CdA:"
+        '
+        'CHK_FillingDrainingVentProperties
+        '
+        Me.CHK_FillingDrainingVentProperties.AutoSize = True
+        Me.CHK_FillingDrainingVentProperties.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.CHK_FillingDrainingVentProperties.Location = New System.Drawing.Point(8, 0)
+        Me.CHK_FillingDrainingVentProperties.Name = "CHK_FillingDrainingVentProperties"
+        Me.CHK_FillingDrainingVentProperties.Size = New System.Drawing.Size(158, 21)
+        Me.CHK_FillingDrainingVentProperties.TabIndex = 2
+        Me.CHK_FillingDrainingVentProperties.Text = "Gas Vent Properties"
+        Me.CHK_FillingDrainingVentProperties.UseVisualStyleBackColor = True
+        '
+        'TXT_FillingDrainingGasCdA
+        '
+        Me.TXT_FillingDrainingGasCdA.AcceptsReturn = True
+        Me.TXT_FillingDrainingGasCdA.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_FillingDrainingGasCdA.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_FillingDrainingGasCdA.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_FillingDrainingGasCdA.Location = New System.Drawing.Point(110, 28)
+        Me.TXT_FillingDrainingGasCdA.MaxLength = 0
+        Me.TXT_FillingDrainingGasCdA.Name = "TXT_FillingDrainingGasCdA"
+        Me.TXT_FillingDrainingGasCdA.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_FillingDrainingGasCdA.Size = New System.Drawing.Size(67, 23)
+        Me.TXT_FillingDrainingGasCdA.TabIndex = 0
+        '
+        'CMB_FillingDrainingGasCdAUnits
+        '
+        Me.CMB_FillingDrainingGasCdAUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_FillingDrainingGasCdAUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_FillingDrainingGasCdAUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_FillingDrainingGasCdAUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_FillingDrainingGasCdAUnits.Location = New System.Drawing.Point(183, 26)
+        Me.CMB_FillingDrainingGasCdAUnits.Name = "CMB_FillingDrainingGasCdAUnits"
+        Me.CMB_FillingDrainingGasCdAUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_FillingDrainingGasCdAUnits.Size = New System.Drawing.Size(96, 25)
+        Me.CMB_FillingDrainingGasCdAUnits.TabIndex = 1
+        '
+        'LBL_LayersInfoHelp
+        '
+        Me.LBL_LayersInfoHelp.ForeColor = System.Drawing.Color.Blue
+        Me.LBL_LayersInfoHelp.LinkArea = New System.Windows.Forms.LinkArea(93, 4)
+        Me.LBL_LayersInfoHelp.Location = New System.Drawing.Point(11, 197)
+        Me.LBL_LayersInfoHelp.Name = "LBL_LayersInfoHelp"
+        Me.LBL_LayersInfoHelp.Size = New System.Drawing.Size(234, 42)
+        Me.LBL_LayersInfoHelp.TabIndex = 18
+        Me.LBL_LayersInfoHelp.TabStop = True
+        Me.LBL_LayersInfoHelp.Text = "The settings for junction color, size, name, etc. are now defined on Workspace La" & _
+            "yers. Click here for more information."
+        Me.LBL_LayersInfoHelp.UseCompatibleTextRendering = True
+        '
+        'FRM_Display
+        '
+        Me.FRM_Display.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_Display.Controls.Add(Me.CHK_DisplayName)
+        Me.FRM_Display.Controls.Add(Me.CHK_DisplayNumber)
+        Me.FRM_Display.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_Display.Location = New System.Drawing.Point(234, 87)
+        Me.FRM_Display.Name = "FRM_Display"
+        Me.FRM_Display.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_Display.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_Display.Size = New System.Drawing.Size(204, 72)
+        Me.FRM_Display.TabIndex = 3
+        Me.FRM_Display.TabStop = False
+        Me.FRM_Display.Text = "Display on Workspace"
+        Me.FRM_Display.Visible = False
+        '
+        'CHK_DisplayName
+        '
+        Me.CHK_DisplayName.BackColor = System.Drawing.SystemColors.Control
+        Me.CHK_DisplayName.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CHK_DisplayName.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.CHK_DisplayName.Location = New System.Drawing.Point(16, 45)
+        Me.CHK_DisplayName.Name = "CHK_DisplayName"
+        Me.CHK_DisplayName.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CHK_DisplayName.Size = New System.Drawing.Size(127, 19)
+        Me.CHK_DisplayName.TabIndex = 1
+        Me.CHK_DisplayName.Text = "J&unction Name"
+        Me.CHK_DisplayName.UseVisualStyleBackColor = False
+        '
+        'CHK_DisplayNumber
+        '
+        Me.CHK_DisplayNumber.BackColor = System.Drawing.SystemColors.Control
+        Me.CHK_DisplayNumber.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CHK_DisplayNumber.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.CHK_DisplayNumber.Location = New System.Drawing.Point(16, 20)
+        Me.CHK_DisplayNumber.Name = "CHK_DisplayNumber"
+        Me.CHK_DisplayNumber.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CHK_DisplayNumber.Size = New System.Drawing.Size(127, 19)
+        Me.CHK_DisplayNumber.TabIndex = 0
+        Me.CHK_DisplayNumber.Text = "Junction Numb&er"
+        Me.CHK_DisplayNumber.UseVisualStyleBackColor = False
+        '
+        'FRM_InitialPressure
+        '
+        Me.FRM_InitialPressure.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_InitialPressure.Controls.Add(Me.TXT_InitialPressure)
+        Me.FRM_InitialPressure.Controls.Add(Me.CMB_InitialPressureUnits)
+        Me.FRM_InitialPressure.Controls.Add(Me.OPT_InitialPressure_Pressure)
+        Me.FRM_InitialPressure.Controls.Add(Me.OPT_InitialPressure_Head)
+        Me.FRM_InitialPressure.Controls.Add(Me.CMB_InitialTemperatureUnits)
+        Me.FRM_InitialPressure.Controls.Add(Me.TXT_InitialTemperature)
+        Me.FRM_InitialPressure.Controls.Add(Me.LBL_InitialPressure)
+        Me.FRM_InitialPressure.Controls.Add(Me.LBL_InitialTemperature)
+        Me.FRM_InitialPressure.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_InitialPressure.Location = New System.Drawing.Point(14, 8)
+        Me.FRM_InitialPressure.Name = "FRM_InitialPressure"
+        Me.FRM_InitialPressure.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_InitialPressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_InitialPressure.Size = New System.Drawing.Size(204, 102)
+        Me.FRM_InitialPressure.TabIndex = 0
+        Me.FRM_InitialPressure.TabStop = False
+        Me.FRM_InitialPressure.Text = "Initial Guesses"
+        '
+        'TXT_InitialPressure
+        '
+        Me.TXT_InitialPressure.AcceptsReturn = True
+        Me.TXT_InitialPressure.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_InitialPressure.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_InitialPressure.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_InitialPressure.Location = New System.Drawing.Point(14, 35)
+        Me.TXT_InitialPressure.MaxLength = 0
+        Me.TXT_InitialPressure.Name = "TXT_InitialPressure"
+        Me.TXT_InitialPressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_InitialPressure.Size = New System.Drawing.Size(67, 23)
+        Me.TXT_InitialPressure.TabIndex = 3
+        '
+        'CMB_InitialPressureUnits
+        '
+        Me.CMB_InitialPressureUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_InitialPressureUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_InitialPressureUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_InitialPressureUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_InitialPressureUnits.Location = New System.Drawing.Point(89, 35)
+        Me.CMB_InitialPressureUnits.Name = "CMB_InitialPressureUnits"
+        Me.CMB_InitialPressureUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_InitialPressureUnits.Size = New System.Drawing.Size(96, 25)
+        Me.CMB_InitialPressureUnits.TabIndex = 4
+        '
+        'OPT_InitialPressure_Pressure
+        '
+        Me.OPT_InitialPressure_Pressure.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_InitialPressure_Pressure.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_InitialPressure_Pressure.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_InitialPressure_Pressure.Location = New System.Drawing.Point(107, 16)
+        Me.OPT_InitialPressure_Pressure.Name = "OPT_InitialPressure_Pressure"
+        Me.OPT_InitialPressure_Pressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_InitialPressure_Pressure.Size = New System.Drawing.Size(73, 17)
+        Me.OPT_InitialPressure_Pressure.TabIndex = 2
+        Me.OPT_InitialPressure_Pressure.TabStop = True
+        Me.OPT_InitialPressure_Pressure.Tag = "1"
+        Me.OPT_InitialPressure_Pressure.Text = "Pressu&re"
+        Me.OPT_InitialPressure_Pressure.UseVisualStyleBackColor = False
+        '
+        'OPT_InitialPressure_Head
+        '
+        Me.OPT_InitialPressure_Head.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_InitialPressure_Head.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_InitialPressure_Head.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_InitialPressure_Head.Location = New System.Drawing.Point(16, 16)
+        Me.OPT_InitialPressure_Head.Name = "OPT_InitialPressure_Head"
+        Me.OPT_InitialPressure_Head.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_InitialPressure_Head.Size = New System.Drawing.Size(82, 17)
+        Me.OPT_InitialPressure_Head.TabIndex = 0
+        Me.OPT_InitialPressure_Head.TabStop = True
+        Me.OPT_InitialPressure_Head.Tag = "0"
+        Me.OPT_InitialPressure_Head.Text = "Hea&d (HGL)"
+        Me.OPT_InitialPressure_Head.UseVisualStyleBackColor = False
+        '
+        'CMB_InitialTemperatureUnits
+        '
+        Me.CMB_InitialTemperatureUnits.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_InitialTemperatureUnits.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_InitialTemperatureUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_InitialTemperatureUnits.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_InitialTemperatureUnits.Location = New System.Drawing.Point(89, 73)
+        Me.CMB_InitialTemperatureUnits.Name = "CMB_InitialTemperatureUnits"
+        Me.CMB_InitialTemperatureUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_InitialTemperatureUnits.Size = New System.Drawing.Size(96, 25)
+        Me.CMB_InitialTemperatureUnits.TabIndex = 7
+        '
+        'TXT_InitialTemperature
+        '
+        Me.TXT_InitialTemperature.AcceptsReturn = True
+        Me.TXT_InitialTemperature.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_InitialTemperature.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_InitialTemperature.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_InitialTemperature.Location = New System.Drawing.Point(14, 73)
+        Me.TXT_InitialTemperature.MaxLength = 0
+        Me.TXT_InitialTemperature.Name = "TXT_InitialTemperature"
+        Me.TXT_InitialTemperature.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_InitialTemperature.Size = New System.Drawing.Size(67, 23)
+        Me.TXT_InitialTemperature.TabIndex = 6
+        '
+        'LBL_InitialPressure
+        '
+        Me.LBL_InitialPressure.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_InitialPressure.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_InitialPressure.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_InitialPressure.Location = New System.Drawing.Point(15, 19)
+        Me.LBL_InitialPressure.Name = "LBL_InitialPressure"
+        Me.LBL_InitialPressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_InitialPressure.Size = New System.Drawing.Size(135, 13)
+        Me.LBL_InitialPressure.TabIndex = 1
+        Me.LBL_InitialPressure.Text = "Initial &Pressure:"
+        '
+        'LBL_InitialTemperature
+        '
+        Me.LBL_InitialTemperature.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_InitialTemperature.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_InitialTemperature.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_InitialTemperature.Location = New System.Drawing.Point(15, 58)
+        Me.LBL_InitialTemperature.Name = "LBL_InitialTemperature"
+        Me.LBL_InitialTemperature.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_InitialTemperature.Size = New System.Drawing.Size(135, 13)
+        Me.LBL_InitialTemperature.TabIndex = 5
+        Me.LBL_InitialTemperature.Text = "Initial Temperatu&re:"
+        '
+        'FRM_Design
+        '
+        Me.FRM_Design.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_Design.Controls.Add(Me.TXT_DesignFactorJct)
+        Me.FRM_Design.Controls.Add(Me.LBL_DesignFactorJct)
+        Me.FRM_Design.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_Design.Location = New System.Drawing.Point(14, 114)
+        Me.FRM_Design.Name = "FRM_Design"
+        Me.FRM_Design.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_Design.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_Design.Size = New System.Drawing.Size(204, 45)
+        Me.FRM_Design.TabIndex = 1
+        Me.FRM_Design.TabStop = False
+        Me.FRM_Design.Text = "Design Factor"
+        '
+        'TXT_DesignFactorJct
+        '
+        Me.TXT_DesignFactorJct.AcceptsReturn = True
+        Me.TXT_DesignFactorJct.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_DesignFactorJct.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_DesignFactorJct.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_DesignFactorJct.Location = New System.Drawing.Point(157, 16)
+        Me.TXT_DesignFactorJct.MaxLength = 0
+        Me.TXT_DesignFactorJct.Name = "TXT_DesignFactorJct"
+        Me.TXT_DesignFactorJct.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_DesignFactorJct.Size = New System.Drawing.Size(33, 23)
+        Me.TXT_DesignFactorJct.TabIndex = 1
+        Me.TXT_DesignFactorJct.Text = "1"
+        '
+        'LBL_DesignFactorJct
+        '
+        Me.LBL_DesignFactorJct.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_DesignFactorJct.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_DesignFactorJct.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_DesignFactorJct.Location = New System.Drawing.Point(16, 21)
+        Me.LBL_DesignFactorJct.Name = "LBL_DesignFactorJct"
+        Me.LBL_DesignFactorJct.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_DesignFactorJct.Size = New System.Drawing.Size(133, 17)
+        Me.LBL_DesignFactorJct.TabIndex = 0
+        Me.LBL_DesignFactorJct.Text = "Junction &Friction Loss:"
+        '
+        'FRM_Icon
+        '
+        Me.FRM_Icon.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_Icon.Controls.Add(Me.CHK_DefaultIconSize)
+        Me.FRM_Icon.Controls.Add(Me.CMB_IconSize)
+        Me.FRM_Icon.Controls.Add(Me.BTN_ChangeIcon)
+        Me.FRM_Icon.Controls.Add(Me.LBL_IconSize)
+        Me.FRM_Icon.Controls.Add(Me.IMG_Icon)
+        Me.FRM_Icon.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_Icon.Location = New System.Drawing.Point(14, 164)
+        Me.FRM_Icon.Name = "FRM_Icon"
+        Me.FRM_Icon.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_Icon.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_Icon.Size = New System.Drawing.Size(204, 54)
+        Me.FRM_Icon.TabIndex = 2
+        Me.FRM_Icon.TabStop = False
+        Me.FRM_Icon.Text = "Workspace Icon"
+        '
+        'CHK_DefaultIconSize
+        '
+        Me.CHK_DefaultIconSize.BackColor = System.Drawing.SystemColors.Control
+        Me.CHK_DefaultIconSize.Checked = True
+        Me.CHK_DefaultIconSize.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.CHK_DefaultIconSize.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CHK_DefaultIconSize.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.CHK_DefaultIconSize.Location = New System.Drawing.Point(16, 55)
+        Me.CHK_DefaultIconSize.Name = "CHK_DefaultIconSize"
+        Me.CHK_DefaultIconSize.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CHK_DefaultIconSize.Size = New System.Drawing.Size(185, 17)
+        Me.CHK_DefaultIconSize.TabIndex = 1
+        Me.CHK_DefaultIconSize.Text = "Use &Workspace Default for Size"
+        Me.CHK_DefaultIconSize.UseVisualStyleBackColor = False
+        '
+        'CMB_IconSize
+        '
+        Me.CMB_IconSize.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_IconSize.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_IconSize.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_IconSize.Enabled = False
+        Me.CMB_IconSize.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_IconSize.Location = New System.Drawing.Point(123, 72)
+        Me.CMB_IconSize.Name = "CMB_IconSize"
+        Me.CMB_IconSize.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_IconSize.Size = New System.Drawing.Size(73, 25)
+        Me.CMB_IconSize.TabIndex = 3
+        '
+        'BTN_ChangeIcon
+        '
+        Me.BTN_ChangeIcon.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_ChangeIcon.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_ChangeIcon.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_ChangeIcon.Location = New System.Drawing.Point(73, 22)
+        Me.BTN_ChangeIcon.Name = "BTN_ChangeIcon"
+        Me.BTN_ChangeIcon.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_ChangeIcon.Size = New System.Drawing.Size(104, 21)
+        Me.BTN_ChangeIcon.TabIndex = 0
+        Me.BTN_ChangeIcon.Text = "Change &Icon..."
+        Me.BTN_ChangeIcon.UseVisualStyleBackColor = False
+        '
+        'LBL_IconSize
+        '
+        Me.LBL_IconSize.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_IconSize.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_IconSize.Enabled = False
+        Me.LBL_IconSize.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_IconSize.Location = New System.Drawing.Point(33, 75)
+        Me.LBL_IconSize.Name = "LBL_IconSize"
+        Me.LBL_IconSize.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_IconSize.Size = New System.Drawing.Size(97, 14)
+        Me.LBL_IconSize.TabIndex = 2
+        Me.LBL_IconSize.Text = "Custom Icon Si&ze:"
+        '
+        'IMG_Icon
+        '
+        Me.IMG_Icon.Cursor = System.Windows.Forms.Cursors.Default
+        Me.IMG_Icon.Location = New System.Drawing.Point(16, 17)
+        Me.IMG_Icon.Name = "IMG_Icon"
+        Me.IMG_Icon.Size = New System.Drawing.Size(42, 32)
+        Me.IMG_Icon.TabIndex = 92
+        Me.IMG_Icon.TabStop = False
+        '
+        'TAB_DesignAlerts
+        '
+        Me.TAB_DesignAlerts.Controls.Add(Me._FRM_DesignAlerts)
+        Me.TAB_DesignAlerts.Name = "TAB_DesignAlerts"
+        Me.TAB_DesignAlerts.Size = New System.Drawing.Size(771, 378)
+        Me.TAB_DesignAlerts.TabVisible = True
+        Me.TAB_DesignAlerts.Text = "&Design Alerts"
+        '
+        '_FRM_DesignAlerts
+        '
+        Me._FRM_DesignAlerts.BackColor = System.Drawing.SystemColors.Control
+        Me._FRM_DesignAlerts.Controls.Add(Me.Label3)
+        Me._FRM_DesignAlerts.Controls.Add(Me.BTN_DAInvert)
+        Me._FRM_DesignAlerts.Controls.Add(Me.BTN_DAAll)
+        Me._FRM_DesignAlerts.Controls.Add(Me.BTN_DANone)
+        Me._FRM_DesignAlerts.Controls.Add(Me.BTN_DAManager)
+        Me._FRM_DesignAlerts.Controls.Add(Me.LST_DesignAlerts)
+        Me._FRM_DesignAlerts.Cursor = System.Windows.Forms.Cursors.Default
+        Me._FRM_DesignAlerts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_DesignAlerts.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._FRM_DesignAlerts.Location = New System.Drawing.Point(0, 0)
+        Me._FRM_DesignAlerts.Name = "_FRM_DesignAlerts"
+        Me._FRM_DesignAlerts.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._FRM_DesignAlerts.Size = New System.Drawing.Size(771, 378)
+        Me._FRM_DesignAlerts.TabIndex = 0
+        Me._FRM_DesignAlerts.Text = "Frame1"
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.SystemColors.Control
+        Me.Label3.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label3.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label3.Location = New System.Drawing.Point(26, 16)
+        Me.Label3.Name = "Label3"
+        Me.Label3.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Label3.Size = New System.Drawing.Size(185, 14)
+        Me.Label3.TabIndex = 0
+        Me.Label3.Text = "D&efined Design Alerts:"
+        '
+        'BTN_DAInvert
+        '
+        Me.BTN_DAInvert.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_DAInvert.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_DAInvert.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_DAInvert.Location = New System.Drawing.Point(110, 183)
+        Me.BTN_DAInvert.Name = "BTN_DAInvert"
+        Me.BTN_DAInvert.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_DAInvert.Size = New System.Drawing.Size(48, 21)
+        Me.BTN_DAInvert.TabIndex = 4
+        Me.BTN_DAInvert.Text = "Invert"
+        Me.BTN_DAInvert.UseVisualStyleBackColor = False
+        '
+        'BTN_DAAll
+        '
+        Me.BTN_DAAll.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_DAAll.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_DAAll.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_DAAll.Location = New System.Drawing.Point(28, 183)
+        Me.BTN_DAAll.Name = "BTN_DAAll"
+        Me.BTN_DAAll.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_DAAll.Size = New System.Drawing.Size(41, 21)
+        Me.BTN_DAAll.TabIndex = 2
+        Me.BTN_DAAll.Text = "All"
+        Me.BTN_DAAll.UseVisualStyleBackColor = False
+        '
+        'BTN_DANone
+        '
+        Me.BTN_DANone.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_DANone.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_DANone.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_DANone.Location = New System.Drawing.Point(69, 183)
+        Me.BTN_DANone.Name = "BTN_DANone"
+        Me.BTN_DANone.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_DANone.Size = New System.Drawing.Size(41, 21)
+        Me.BTN_DANone.TabIndex = 3
+        Me.BTN_DANone.Text = "None"
+        Me.BTN_DANone.UseVisualStyleBackColor = False
+        '
+        'BTN_DAManager
+        '
+        Me.BTN_DAManager.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_DAManager.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_DAManager.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_DAManager.Image = My.Resources.Resources.DesignAlertBlack_16
+        Me.BTN_DAManager.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BTN_DAManager.Location = New System.Drawing.Point(326, 183)
+        Me.BTN_DAManager.Name = "BTN_DAManager"
+        Me.BTN_DAManager.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_DAManager.Size = New System.Drawing.Size(150, 27)
+        Me.BTN_DAManager.TabIndex = 5
+        Me.BTN_DAManager.Text = "     Design Alert &Manager..."
+        Me.BTN_DAManager.UseVisualStyleBackColor = False
+        '
+        'LST_DesignAlerts
+        '
+        Me.LST_DesignAlerts.BackColor = System.Drawing.SystemColors.Window
+        Me.LST_DesignAlerts.CheckOnClick = True
+        Me.LST_DesignAlerts.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LST_DesignAlerts.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.LST_DesignAlerts.HorizontalScrollbar = True
+        Me.LST_DesignAlerts.Location = New System.Drawing.Point(28, 33)
+        Me.LST_DesignAlerts.Name = "LST_DesignAlerts"
+        Me.LST_DesignAlerts.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LST_DesignAlerts.SelectedIndexLast = 0
+        Me.LST_DesignAlerts.Size = New System.Drawing.Size(448, 112)
+        Me.LST_DesignAlerts.TabIndex = 1
+        '
+        'TAB_Sizing
+        '
+        Me.TAB_Sizing.Appearance.PageClient.BackColor = System.Drawing.SystemColors.Control
+        Me.TAB_Sizing.Appearance.PageClient.Options.UseBackColor = True
+        Me.TAB_Sizing.Controls.Add(Me._FRM_TabFolder_2)
+        Me.TAB_Sizing.Name = "TAB_Sizing"
+        Me.TAB_Sizing.Size = New System.Drawing.Size(771, 378)
+        Me.TAB_Sizing.TabVisible = True
+        Me.TAB_Sizing.Text = "Si&zing"
+        '
+        '_FRM_TabFolder_2
+        '
+        Me._FRM_TabFolder_2.BackColor = System.Drawing.SystemColors.Control
+        Me._FRM_TabFolder_2.Controls.Add(Me.BTN_Constraints)
+        Me._FRM_TabFolder_2.Controls.Add(Me.BTN_SizingSummary)
+        Me._FRM_TabFolder_2.Controls.Add(Me.BTN_SelectConstraint_None)
+        Me._FRM_TabFolder_2.Controls.Add(Me.BTN_SelectConstraint_All)
+        Me._FRM_TabFolder_2.Controls.Add(Me.BTN_SelectConstraint_Invert)
+        Me._FRM_TabFolder_2.Controls.Add(Me.LST_Constraints)
+        Me._FRM_TabFolder_2.Controls.Add(Me.BTN_SetJctCost)
+        Me._FRM_TabFolder_2.Controls.Add(Me.LST_CostsInfo)
+        Me._FRM_TabFolder_2.Controls.Add(Me.FRM_Sizing)
+        Me._FRM_TabFolder_2.Controls.Add(Me.LBL_Constraints)
+        Me._FRM_TabFolder_2.Controls.Add(Me.LBL_CostDBDesc)
+        Me._FRM_TabFolder_2.Cursor = System.Windows.Forms.Cursors.Default
+        Me._FRM_TabFolder_2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_TabFolder_2.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._FRM_TabFolder_2.Location = New System.Drawing.Point(0, 0)
+        Me._FRM_TabFolder_2.Name = "_FRM_TabFolder_2"
+        Me._FRM_TabFolder_2.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._FRM_TabFolder_2.Size = New System.Drawing.Size(771, 378)
+        Me._FRM_TabFolder_2.TabIndex = 0
+        Me._FRM_TabFolder_2.Text = "Frame1"
+        '
+        'BTN_Constraints
+        '
+        Me.BTN_Constraints.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_Constraints.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_Constraints.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_Constraints.Location = New System.Drawing.Point(438, 275)
+        Me.BTN_Constraints.Name = "BTN_Constraints"
+        Me.BTN_Constraints.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_Constraints.Size = New System.Drawing.Size(118, 21)
+        Me.BTN_Constraints.TabIndex = 10
+        Me.BTN_Constraints.Text = "Sizing &Parameters..."
+        Me.BTN_Constraints.UseVisualStyleBackColor = False
+        '
+        'BTN_SizingSummary
+        '
+        Me.BTN_SizingSummary.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_SizingSummary.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_SizingSummary.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_SizingSummary.Location = New System.Drawing.Point(316, 275)
+        Me.BTN_SizingSummary.Name = "BTN_SizingSummary"
+        Me.BTN_SizingSummary.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_SizingSummary.Size = New System.Drawing.Size(116, 21)
+        Me.BTN_SizingSummary.TabIndex = 9
+        Me.BTN_SizingSummary.Text = "Sizing Summar&y..."
+        Me.BTN_SizingSummary.UseVisualStyleBackColor = False
+        '
+        'BTN_SelectConstraint_None
+        '
+        Me.BTN_SelectConstraint_None.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_SelectConstraint_None.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_SelectConstraint_None.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_SelectConstraint_None.Location = New System.Drawing.Point(358, 248)
+        Me.BTN_SelectConstraint_None.Name = "BTN_SelectConstraint_None"
+        Me.BTN_SelectConstraint_None.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_SelectConstraint_None.Size = New System.Drawing.Size(42, 21)
+        Me.BTN_SelectConstraint_None.TabIndex = 7
+        Me.BTN_SelectConstraint_None.Text = "None"
+        Me.BTN_SelectConstraint_None.UseVisualStyleBackColor = False
+        '
+        'BTN_SelectConstraint_All
+        '
+        Me.BTN_SelectConstraint_All.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_SelectConstraint_All.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_SelectConstraint_All.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_SelectConstraint_All.Location = New System.Drawing.Point(316, 248)
+        Me.BTN_SelectConstraint_All.Name = "BTN_SelectConstraint_All"
+        Me.BTN_SelectConstraint_All.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_SelectConstraint_All.Size = New System.Drawing.Size(42, 21)
+        Me.BTN_SelectConstraint_All.TabIndex = 6
+        Me.BTN_SelectConstraint_All.Text = "All"
+        Me.BTN_SelectConstraint_All.UseVisualStyleBackColor = False
+        '
+        'BTN_SelectConstraint_Invert
+        '
+        Me.BTN_SelectConstraint_Invert.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_SelectConstraint_Invert.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_SelectConstraint_Invert.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_SelectConstraint_Invert.Location = New System.Drawing.Point(400, 248)
+        Me.BTN_SelectConstraint_Invert.Name = "BTN_SelectConstraint_Invert"
+        Me.BTN_SelectConstraint_Invert.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_SelectConstraint_Invert.Size = New System.Drawing.Size(45, 21)
+        Me.BTN_SelectConstraint_Invert.TabIndex = 8
+        Me.BTN_SelectConstraint_Invert.Text = "Invert"
+        Me.BTN_SelectConstraint_Invert.UseVisualStyleBackColor = False
+        '
+        'LST_Constraints
+        '
+        Me.LST_Constraints.BackColor = System.Drawing.SystemColors.Window
+        Me.LST_Constraints.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LST_Constraints.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.LST_Constraints.Location = New System.Drawing.Point(316, 163)
+        Me.LST_Constraints.Name = "LST_Constraints"
+        Me.LST_Constraints.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LST_Constraints.SelectedIndexLast = 0
+        Me.LST_Constraints.Size = New System.Drawing.Size(334, 40)
+        Me.LST_Constraints.Sorted = True
+        Me.LST_Constraints.TabIndex = 5
+        '
+        'BTN_SetJctCost
+        '
+        Me.BTN_SetJctCost.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_SetJctCost.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_SetJctCost.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_SetJctCost.Location = New System.Drawing.Point(316, 112)
+        Me.BTN_SetJctCost.Name = "BTN_SetJctCost"
+        Me.BTN_SetJctCost.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_SetJctCost.Size = New System.Drawing.Size(155, 21)
+        Me.BTN_SetJctCost.TabIndex = 3
+        Me.BTN_SetJctCost.Text = "Cost Application..."
+        Me.BTN_SetJctCost.UseVisualStyleBackColor = False
+        '
+        'LST_CostsInfo
+        '
+        Me.LST_CostsInfo.BackColor = System.Drawing.SystemColors.Window
+        Me.LST_CostsInfo.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LST_CostsInfo.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.LST_CostsInfo.ItemHeight = 17
+        Me.LST_CostsInfo.Location = New System.Drawing.Point(316, 24)
+        Me.LST_CostsInfo.Name = "LST_CostsInfo"
+        Me.LST_CostsInfo.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LST_CostsInfo.SelectedIndexLast = 0
+        Me.LST_CostsInfo.Size = New System.Drawing.Size(334, 55)
+        Me.LST_CostsInfo.TabIndex = 2
+        '
+        'FRM_Sizing
+        '
+        Me.FRM_Sizing.BackColor = System.Drawing.SystemColors.Control
+        Me.FRM_Sizing.Controls.Add(Me.OPT_IncludeCost_All)
+        Me.FRM_Sizing.Controls.Add(Me.OPT_IncludeCost_CostReportOnly)
+        Me.FRM_Sizing.Controls.Add(Me.OPT_IncludeCost_DoNotInclude)
+        Me.FRM_Sizing.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.FRM_Sizing.Location = New System.Drawing.Point(17, 12)
+        Me.FRM_Sizing.Name = "FRM_Sizing"
+        Me.FRM_Sizing.Padding = New System.Windows.Forms.Padding(0)
+        Me.FRM_Sizing.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FRM_Sizing.Size = New System.Drawing.Size(268, 87)
+        Me.FRM_Sizing.TabIndex = 0
+        Me.FRM_Sizing.TabStop = False
+        Me.FRM_Sizing.Text = "Sizing and Cost"
+        '
+        'OPT_IncludeCost_All
+        '
+        Me.OPT_IncludeCost_All.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_IncludeCost_All.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_IncludeCost_All.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_IncludeCost_All.Location = New System.Drawing.Point(10, 60)
+        Me.OPT_IncludeCost_All.Name = "OPT_IncludeCost_All"
+        Me.OPT_IncludeCost_All.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_IncludeCost_All.Size = New System.Drawing.Size(249, 19)
+        Me.OPT_IncludeCost_All.TabIndex = 2
+        Me.OPT_IncludeCost_All.TabStop = True
+        Me.OPT_IncludeCost_All.Tag = "2"
+        Me.OPT_IncludeCost_All.Text = "&Include in Cost Report and Sizing Calculations"
+        Me.OPT_IncludeCost_All.UseVisualStyleBackColor = False
+        '
+        'OPT_IncludeCost_CostReportOnly
+        '
+        Me.OPT_IncludeCost_CostReportOnly.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_IncludeCost_CostReportOnly.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_IncludeCost_CostReportOnly.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_IncludeCost_CostReportOnly.Location = New System.Drawing.Point(10, 40)
+        Me.OPT_IncludeCost_CostReportOnly.Name = "OPT_IncludeCost_CostReportOnly"
+        Me.OPT_IncludeCost_CostReportOnly.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_IncludeCost_CostReportOnly.Size = New System.Drawing.Size(249, 19)
+        Me.OPT_IncludeCost_CostReportOnly.TabIndex = 1
+        Me.OPT_IncludeCost_CostReportOnly.TabStop = True
+        Me.OPT_IncludeCost_CostReportOnly.Tag = "1"
+        Me.OPT_IncludeCost_CostReportOnly.Text = "Include Cost in Cost &Report Only"
+        Me.OPT_IncludeCost_CostReportOnly.UseVisualStyleBackColor = False
+        '
+        'OPT_IncludeCost_DoNotInclude
+        '
+        Me.OPT_IncludeCost_DoNotInclude.BackColor = System.Drawing.SystemColors.Control
+        Me.OPT_IncludeCost_DoNotInclude.Cursor = System.Windows.Forms.Cursors.Default
+        Me.OPT_IncludeCost_DoNotInclude.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OPT_IncludeCost_DoNotInclude.Location = New System.Drawing.Point(10, 19)
+        Me.OPT_IncludeCost_DoNotInclude.Name = "OPT_IncludeCost_DoNotInclude"
+        Me.OPT_IncludeCost_DoNotInclude.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OPT_IncludeCost_DoNotInclude.Size = New System.Drawing.Size(169, 19)
+        Me.OPT_IncludeCost_DoNotInclude.TabIndex = 0
+        Me.OPT_IncludeCost_DoNotInclude.TabStop = True
+        Me.OPT_IncludeCost_DoNotInclude.Tag = "0"
+        Me.OPT_IncludeCost_DoNotInclude.Text = "Do Not Inclu&de Cost"
+        Me.OPT_IncludeCost_DoNotInclude.UseVisualStyleBackColor = False
+        '
+        'LBL_Constraints
+        '
+        Me.LBL_Constraints.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_Constraints.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_Constraints.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_Constraints.Location = New System.Drawing.Point(316, 147)
+        Me.LBL_Constraints.Name = "LBL_Constraints"
+        Me.LBL_Constraints.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_Constraints.Size = New System.Drawing.Size(168, 14)
+        Me.LBL_Constraints.TabIndex = 4
+        Me.LBL_Constraints.Text = "Design Requirements:"
+        '
+        'LBL_CostDBDesc
+        '
+        Me.LBL_CostDBDesc.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_CostDBDesc.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_CostDBDesc.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_CostDBDesc.Location = New System.Drawing.Point(316, 8)
+        Me.LBL_CostDBDesc.Name = "LBL_CostDBDesc"
+        Me.LBL_CostDBDesc.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_CostDBDesc.Size = New System.Drawing.Size(275, 14)
+        Me.LBL_CostDBDesc.TabIndex = 1
+        Me.LBL_CostDBDesc.Text = "Cost Information:"
+        '
+        'TAB_Notes
+        '
+        Me.TAB_Notes.Appearance.PageClient.BackColor = System.Drawing.SystemColors.Control
+        Me.TAB_Notes.Appearance.PageClient.Options.UseBackColor = True
+        Me.TAB_Notes.Controls.Add(Me._FRM_TabFolder_3)
+        Me.TAB_Notes.Name = "TAB_Notes"
+        Me.TAB_Notes.Size = New System.Drawing.Size(771, 378)
+        Me.TAB_Notes.TabVisible = True
+        Me.TAB_Notes.Text = "No&tes"
+        '
+        '_FRM_TabFolder_3
+        '
+        Me._FRM_TabFolder_3.BackColor = System.Drawing.SystemColors.Control
+        Me._FRM_TabFolder_3.Controls.Add(Me.BTN_ClearText)
+        Me._FRM_TabFolder_3.Controls.Add(Me.TXT_Notes)
+        Me._FRM_TabFolder_3.Cursor = System.Windows.Forms.Cursors.Default
+        Me._FRM_TabFolder_3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_TabFolder_3.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._FRM_TabFolder_3.Location = New System.Drawing.Point(0, 0)
+        Me._FRM_TabFolder_3.Name = "_FRM_TabFolder_3"
+        Me._FRM_TabFolder_3.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._FRM_TabFolder_3.Size = New System.Drawing.Size(771, 378)
+        Me._FRM_TabFolder_3.TabIndex = 0
+        Me._FRM_TabFolder_3.Text = "Frame1"
+        '
+        'BTN_ClearText
+        '
+        Me.BTN_ClearText.BackColor = System.Drawing.SystemColors.Control
+        Me.BTN_ClearText.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_ClearText.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.BTN_ClearText.Location = New System.Drawing.Point(330, 320)
+        Me.BTN_ClearText.Name = "BTN_ClearText"
+        Me.BTN_ClearText.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.BTN_ClearText.Size = New System.Drawing.Size(105, 21)
+        Me.BTN_ClearText.TabIndex = 1
+        Me.BTN_ClearText.Text = "Clear Te&xt"
+        Me.BTN_ClearText.UseVisualStyleBackColor = False
+        '
+        'TXT_Notes
+        '
+        Me.TXT_Notes.AcceptsReturn = True
+        Me.TXT_Notes.BackColor = System.Drawing.SystemColors.Window
+        Me.TXT_Notes.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.TXT_Notes.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.TXT_Notes.Location = New System.Drawing.Point(20, 27)
+        Me.TXT_Notes.MaxLength = 0
+        Me.TXT_Notes.Multiline = True
+        Me.TXT_Notes.Name = "TXT_Notes"
+        Me.TXT_Notes.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.TXT_Notes.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.TXT_Notes.Size = New System.Drawing.Size(727, 277)
+        Me.TXT_Notes.TabIndex = 0
+        '
+        'TAB_Status
+        '
+        Me.TAB_Status.Appearance.PageClient.BackColor = System.Drawing.SystemColors.Control
+        Me.TAB_Status.Appearance.PageClient.Options.UseBackColor = True
+        Me.TAB_Status.Controls.Add(Me._FRM_TabFolder_4)
+        Me.TAB_Status.Name = "TAB_Status"
+        Me.TAB_Status.Size = New System.Drawing.Size(771, 378)
+        Me.TAB_Status.TabVisible = True
+        Me.TAB_Status.Text = "&Status"
+        '
+        '_FRM_TabFolder_4
+        '
+        Me._FRM_TabFolder_4.BackColor = System.Drawing.SystemColors.Control
+        Me._FRM_TabFolder_4.Controls.Add(Me.LST_Undefined)
+        Me._FRM_TabFolder_4.Controls.Add(Me.LBL_Undefined)
+        Me._FRM_TabFolder_4.Cursor = System.Windows.Forms.Cursors.Default
+        Me._FRM_TabFolder_4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_TabFolder_4.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._FRM_TabFolder_4.Location = New System.Drawing.Point(0, 0)
+        Me._FRM_TabFolder_4.Name = "_FRM_TabFolder_4"
+        Me._FRM_TabFolder_4.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._FRM_TabFolder_4.Size = New System.Drawing.Size(771, 378)
+        Me._FRM_TabFolder_4.TabIndex = 0
+        Me._FRM_TabFolder_4.Text = "Frame1"
+        '
+        'LST_Undefined
+        '
+        Me.LST_Undefined.BackColor = System.Drawing.SystemColors.Window
+        Me.LST_Undefined.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LST_Undefined.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.LST_Undefined.ItemHeight = 17
+        Me.LST_Undefined.Location = New System.Drawing.Point(22, 39)
+        Me.LST_Undefined.Name = "LST_Undefined"
+        Me.LST_Undefined.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LST_Undefined.SelectedIndexLast = 0
+        Me.LST_Undefined.Size = New System.Drawing.Size(727, 259)
+        Me.LST_Undefined.TabIndex = 1
+        '
+        'LBL_Undefined
+        '
+        Me.LBL_Undefined.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_Undefined.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_Undefined.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_Undefined.Location = New System.Drawing.Point(17, 17)
+        Me.LBL_Undefined.Name = "LBL_Undefined"
+        Me.LBL_Undefined.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_Undefined.Size = New System.Drawing.Size(208, 13)
+        Me.LBL_Undefined.TabIndex = 0
+        Me.LBL_Undefined.Text = "Undefined Items:"
+        '
+        'LBL_ReadOnly
+        '
+        Me.LBL_ReadOnly.BackColor = System.Drawing.SystemColors.Control
+        Me.LBL_ReadOnly.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_ReadOnly.ForeColor = System.Drawing.Color.Red
+        Me.LBL_ReadOnly.Location = New System.Drawing.Point(259, 6)
+        Me.LBL_ReadOnly.Name = "LBL_ReadOnly"
+        Me.LBL_ReadOnly.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_ReadOnly.Size = New System.Drawing.Size(86, 27)
+        Me.LBL_ReadOnly.TabIndex = 6
+        Me.LBL_ReadOnly.Text = "READ-ONLY INFORMATION"
+        Me.LBL_ReadOnly.Visible = False
+        '
+        'LBL_JctNumber
+        '
+        Me.LBL_JctNumber.AutoSize = True
+        Me.LBL_JctNumber.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_JctNumber.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_JctNumber.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_JctNumber.Location = New System.Drawing.Point(19, 16)
+        Me.LBL_JctNumber.Name = "LBL_JctNumber"
+        Me.LBL_JctNumber.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_JctNumber.Size = New System.Drawing.Size(62, 17)
+        Me.LBL_JctNumber.TabIndex = 4
+        Me.LBL_JctNumber.Text = "Num&ber:"
+        Me.LBL_JctNumber.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'LBL_SameAs
+        '
+        Me.LBL_SameAs.AutoSize = True
+        Me.LBL_SameAs.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_SameAs.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_SameAs.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_SameAs.Location = New System.Drawing.Point(19, 85)
+        Me.LBL_SameAs.Name = "LBL_SameAs"
+        Me.LBL_SameAs.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_SameAs.Size = New System.Drawing.Size(144, 17)
+        Me.LBL_SameAs.TabIndex = 11
+        Me.LBL_SameAs.Text = "Copy Data From J&ct..."
+        '
+        'LBL_Name
+        '
+        Me.LBL_Name.AutoSize = True
+        Me.LBL_Name.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_Name.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_Name.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_Name.Location = New System.Drawing.Point(19, 39)
+        Me.LBL_Name.Name = "LBL_Name"
+        Me.LBL_Name.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_Name.Size = New System.Drawing.Size(49, 17)
+        Me.LBL_Name.TabIndex = 7
+        Me.LBL_Name.Text = "Na&me:"
+        '
+        'LBL_CustomList
+        '
+        Me.LBL_CustomList.AutoSize = True
+        Me.LBL_CustomList.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_CustomList.Cursor = System.Windows.Forms.Cursors.Default
+        Me.LBL_CustomList.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.LBL_CustomList.Location = New System.Drawing.Point(19, 62)
+        Me.LBL_CustomList.Name = "LBL_CustomList"
+        Me.LBL_CustomList.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LBL_CustomList.Size = New System.Drawing.Size(78, 17)
+        Me.LBL_CustomList.TabIndex = 9
+        Me.LBL_CustomList.Text = "&Library Jct:"
+        '
+        'CMB_SameAs
+        '
+        Me.CMB_SameAs.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_SameAs.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_SameAs.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_SameAs.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_SameAs.Location = New System.Drawing.Point(128, 82)
+        Me.CMB_SameAs.Name = "CMB_SameAs"
+        Me.CMB_SameAs.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_SameAs.Size = New System.Drawing.Size(220, 25)
+        Me.CMB_SameAs.TabIndex = 12
+        '
+        'CMB_Name
+        '
+        Me.CMB_Name.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_Name.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_Name.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_Name.Location = New System.Drawing.Point(128, 35)
+        Me.CMB_Name.Name = "CMB_Name"
+        Me.CMB_Name.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_Name.Size = New System.Drawing.Size(220, 25)
+        Me.CMB_Name.Sorted = True
+        Me.CMB_Name.TabIndex = 15
+        '
+        'CMB_CustomList
+        '
+        Me.CMB_CustomList.BackColor = System.Drawing.SystemColors.Window
+        Me.CMB_CustomList.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CMB_CustomList.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_CustomList.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.CMB_CustomList.Location = New System.Drawing.Point(128, 58)
+        Me.CMB_CustomList.Name = "CMB_CustomList"
+        Me.CMB_CustomList.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CMB_CustomList.Size = New System.Drawing.Size(220, 25)
+        Me.CMB_CustomList.Sorted = True
+        Me.CMB_CustomList.TabIndex = 10
+        '
+        'Orifice_Form
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.BackColor = System.Drawing.SystemColors.Control
+        Me.CancelButton = Me.BTN_Cancel
+        Me.ClientSize = New System.Drawing.Size(796, 545)
+        Me.Controls.Add(Me.FRM_Elevation)
+        Me.Controls.Add(Me.FRM_Pipes)
+        Me.Controls.Add(Me.CMB_SameAs)
+        Me.Controls.Add(Me.BTN_Jump)
+        Me.Controls.Add(Me.CMB_Name)
+        Me.Controls.Add(Me.BTN_OK)
+        Me.Controls.Add(Me.BTN_Cancel)
+        Me.Controls.Add(Me.BTN_Help)
+        Me.Controls.Add(Me.TXT_JctNumber)
+        Me.Controls.Add(Me.CMB_CustomList)
+        Me.Controls.Add(Me.TAB_Specs)
+        Me.Controls.Add(Me.LBL_ReadOnly)
+        Me.Controls.Add(Me.LBL_JctNumber)
+        Me.Controls.Add(Me.LBL_SameAs)
+        Me.Controls.Add(Me.LBL_Name)
+        Me.Controls.Add(Me.LBL_CustomList)
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.KeyPreview = True
+        Me.Location = New System.Drawing.Point(148, 147)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Orifice_Form"
+        Me.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Orifice Properties"
+        Me.FRM_Elevation.ResumeLayout(False)
+        Me.FRM_Elevation.PerformLayout()
+        Me.FRM_Pipes.ResumeLayout(False)
+        Me.FRM_Pipes.PerformLayout()
+        CType(Me.TAB_Specs, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TAB_Specs.ResumeLayout(False)
+        Me.TAB_LossModel.ResumeLayout(False)
+        Me.TAB_LossModel.PerformLayout()
+        Me._FRM_TabFolder_0.ResumeLayout(False)
+        Me._FRM_TabFolder_0.PerformLayout()
+        Me.FRM_RestrictedArea.ResumeLayout(False)
+        Me.FRM_RestrictedArea.PerformLayout()
+        Me.FRM_BaseAreaType.ResumeLayout(False)
+        Me.FRM_BaseAreaType.PerformLayout()
+        Me.FRM_OrificeDimensions.ResumeLayout(False)
+        Me.FRM_OrificeDimensions.PerformLayout()
+        Me.FRM_OrificeType.ResumeLayout(False)
+        Me.FRM_LossModel.ResumeLayout(False)
+        Me.FRM_LossModel.PerformLayout()
+        CType(Me.TAB_Curve, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TAB_Curve.ResumeLayout(False)
+        Me.TAB_Curve_LossMultipliers.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.mEditGrid.ResumeLayout(False)
+        CType(Me.GRD_LossMultiplier, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TAB_Curve_Graph.ResumeLayout(False)
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        CType(Me.GRA_Curve, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TAB_Curve_ParametersAndConstants.ResumeLayout(False)
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel3.PerformLayout()
+        CType(Me.IMG_Equation, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GRD_Constants, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.FRM_ExitOrifice.ResumeLayout(False)
+        Me.FRM_ExitOrifice.PerformLayout()
+        Me.TAB_Optional.ResumeLayout(False)
+        Me._FRM_TabFolder_1.ResumeLayout(False)
+        Me.FRM_FillingDrainingVentProperties.ResumeLayout(False)
+        Me.FRM_FillingDrainingVentProperties.PerformLayout()
+        Me.FRM_Display.ResumeLayout(False)
+        Me.FRM_InitialPressure.ResumeLayout(False)
+        Me.FRM_InitialPressure.PerformLayout()
+        Me.FRM_Design.ResumeLayout(False)
+        Me.FRM_Design.PerformLayout()
+        Me.FRM_Icon.ResumeLayout(False)
+        CType(Me.IMG_Icon, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TAB_DesignAlerts.ResumeLayout(False)
+        Me._FRM_DesignAlerts.ResumeLayout(False)
+        Me.TAB_Sizing.ResumeLayout(False)
+        Me._FRM_TabFolder_2.ResumeLayout(False)
+        Me.FRM_Sizing.ResumeLayout(False)
+        Me.TAB_Notes.ResumeLayout(False)
+        Me._FRM_TabFolder_3.ResumeLayout(False)
+        Me._FRM_TabFolder_3.PerformLayout()
+        Me.TAB_Status.ResumeLayout(False)
+        Me._FRM_TabFolder_4.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+#End Region
+
+End Class

@@ -1,0 +1,46 @@
+Partial Class Orifice_Form
+	Inherits Form
+	Implements Junction_Mod.iCommonJunctionForm, Junction_Mod.iSpecWinCurveData, Junction_Mod.iSpecWinOptimization, Junction_Mod.iFillingDraining
+	Public WithEvents OPT_OrificeType_User As RadioButton
+	Public WithEvents FRM_OrificeType As GroupBox
+	Public WithEvents BTN_Constants As Button
+    Public WithEvents OPT_Loss_ResistanceCurve As RadioButton
+    Public WithEvents OPT_Loss_KConstant As RadioButton
+    Public WithEvents OPT_Loss_Cd As RadioButton
+    Public WithEvents FRM_LossModel As GroupBox
+    Public WithEvents TXT_Loss As TextBox
+    Public WithEvents LBL_MultiplierDiameterUnits As Label
+    Public WithEvents LBL_OptionalColor As Label
+    Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents TXT_Check As TextBox
+    Public WithEvents BTN_ScaleMultiplier As Button
+    Public WithEvents BTN_GetNominalID As Button
+    Public WithEvents TAB_Curve_LossMultipliers As AFTTabPage
+    Public WithEvents LBL_MaxAxis As Label
+    Public WithEvents BTN_UpdateGraph As Button
+    Public WithEvents TXT_MaxAxisValue As TextBox
+    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents IMG_Equation As PictureBox
+    Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
+    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents TXT_BackPressure As TextBox
+    Public WithEvents CMB_BackPressureUnits As SelteVel
+    Public WithEvents OPT_BackPressureType_Head As RadioButton
+    Public WithEvents OPT_BackPressureType_Pressure As RadioButton
+    Public WithEvents CMB_BackTemperatureUnits As SelteVel
+    Public WithEvents TXT_BackTemperature As TextBox
+    Public WithEvents LBL_BackPressure As Label
+    Public WithEvents LBL_BackTemperature As Label
+    Public WithEvents FRM_ExitOrifice As GroupBox
+    Public WithEvents LBL_Loss As Label
+    Public WithEvents _FRM_TabFolder_0 As Panel
+    Public WithEvents TAB_LossModel As AFTTabPage
+    Public WithEvents CHK_DisplayName As CheckBox
+    Public WithEvents CHK_DisplayNumber As CheckBox
+    Public WithEvents FRM_Display As GroupBox
+    Public WithEvents TXT_InitialPressure As TextBox
+    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents OPT_InitialPressure_Pressure As RadioButton
+End Class

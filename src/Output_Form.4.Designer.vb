@@ -1,0 +1,64 @@
+Partial Class Output_Form
+    Inherits System.Windows.Forms.Form
+
+
+    Friend WithEvents TAB_GeneralOutput As CodeBase.RENVEVIATab
+    Friend WithEvents TAB_Warnings As CodeBase.RENVEVIATabPage
+    Friend WithEvents TAB_General As CodeBase.RENVEVIATabPage
+    Friend WithEvents TAB_PipeOutput As RENVEVIATab
+    Friend WithEvents TAB_Pipes As RENVEVIATabPage
+    Friend WithEvents TAB_JunctionOutput As RENVEVIATab
+    Friend WithEvents TAB_All_Junctions As RENVEVIATabPage
+    Friend WithEvents lbltop As Label
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents pnlTabs As RENVEVIAPanel
+    Friend WithEvents P3 As RENVEVIAPanelXpand
+    Friend WithEvents s2 As Splitter
+    Friend WithEvents P2 As RENVEVIAPanelXpand
+    Friend WithEvents s1 As Splitter
+    Friend WithEvents P1 As RENVEVIAPanelXpand
+    Friend WithEvents mQuickGraphUnits As ContextMenuStrip
+    Friend WithEvents mQuickGraph As ToolStripMenuItem
+    Friend WithEvents mChangeUnits As ToolStripMenuItem
+    Friend WithEvents pnlPipeTimeSlider As Panel
+    Friend WithEvents Panel3 As Panel
+    Public WithEvents BTN_TransientGrid_ToEnd As Button
+    Public WithEvents BTN_TransientGrid_ForwardOne As Button
+    Public WithEvents BTN_TransientGrid_ToBeginning As Button
+    Public WithEvents BTN_TransientGrid_BackOne As Button
+    Public WithEvents LBL_Directions As Label
+    Friend WithEvents RenveviaListCopy1 As RENVEVIAListCopy
+    Friend WithEvents mPipeHxResultsDiagram As ToolStripMenuItem
+    Friend WithEvents mPumpResultsDiagram As ToolStripMenuItem
+    Friend WithEvents mValveResultsDiagram As ToolStripMenuItem
+    Public WithEvents GRD_ForceSummary As DradaVan
+    Public WithEvents LST_PFA As ListBox
+    Friend WithEvents mExcelSep As ToolStripSeparator
+    Friend WithEvents mExcelLinkAdd As ToolStripMenuItem
+    Friend WithEvents mExcelManage As ToolStripMenuItem
+    Friend WithEvents mNoteSep As ToolStripSeparator
+    Friend WithEvents mNoteAdd As ToolStripMenuItem
+    Friend WithEvents mSepDA As ToolStripSeparator
+    Friend WithEvents mCreateDesignAlert As ToolStripMenuItem
+    Friend WithEvents mSepFind As ToolStripSeparator
+    Friend WithEvents mFindOnWorkspace As ToolStripMenuItem
+    Public WithEvents LST_Standards As ListBox
+    Friend WithEvents mSort As ToolStripMenuItem
+    Friend WithEvents mSortAsc As ToolStripMenuItem
+    Friend WithEvents mSortDesc As ToolStripMenuItem
+    Friend WithEvents MSortSep As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem2 As ToolStripSeparator
+    Friend WithEvents mSortAscAbs As ToolStripMenuItem
+    Friend WithEvents mSortDescAbs As ToolStripMenuItem
+    Friend WithEvents mDiagSep As ToolStripSeparator
+    Friend WithEvents mCopySep As ToolStripSeparator
+    Friend WithEvents mCopy As ToolStripMenuItem
+    Friend WithEvents mPropertiesSep As ToolStripSeparator
+    Friend WithEvents mProperties As ToolStripMenuItem
+    Friend WithEvents StandaloneBarDockControl1 As DevExpress.XtraBars.StandaloneBarDockControl
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents SBR As DevExpress.XtraBars.Bar
+    Friend WithEvents RenveviaLabelPoweredBy1 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BTN_AlertText As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tb_Zoom100 As DevExpress.XtraBars.BarButtonItem
+End Class

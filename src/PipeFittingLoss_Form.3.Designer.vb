@@ -1,0 +1,53 @@
+Partial Class PipeFittingLoss_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents TAB_Orifices As RENVEVIATabPage
+    Public WithEvents OPT_AreaChangeType_Cont_to_SmallArea As RadioButton
+    Public WithEvents OPT_AreaChangeType_Exp_to_PipeArea As RadioButton
+    Public WithEvents OPT_AreaChangeType_Cont_to_PipeArea As RadioButton
+    Public WithEvents OPT_AreaChangeType_Exp_to_LargerArea As RadioButton
+    Public WithEvents FRA_AreaChangeTypes As GroupBox
+    Public WithEvents CMB_AreaChangeAreaRatio As RENVEVIAComboBox
+    Public WithEvents CMB_AreaChangeAngle As RENVEVIAComboBox
+    Public WithEvents OPT_Shape_Conical As RadioButton
+    Public WithEvents OPT_Shape_Abrupt As RadioButton
+    Public WithEvents LBL_AreaChangeAngleHeader As Label
+    Public WithEvents FRA_AreaChangeShape As GroupBox
+    Public WithEvents BTN_AddLoss As Button
+    Public WithEvents LBL_AreaChangeSource As Label
+    Public WithEvents LBL_AreaRatioHeader As Label
+    Public WithEvents LBL_AvailableK As Label
+    Public WithEvents LBL_LossK_AreaChanges As Label
+    Public WithEvents FRA_Available As GroupBox
+    Public WithEvents LST_PipeLosses As RENVEVIAListBox
+    Public WithEvents BTN_DeleteLoss As Button
+    Public WithEvents TXT_EditQuant As TextBox
+    Public WithEvents IMG_Component_AreaChanges As PictureBox
+    Public WithEvents LBL_EditQuant As Label
+    Public WithEvents LBL_TitleTotalK_AreaChanges As Label
+    Public WithEvents LBL_TotalK_AreaChanges As Label
+    Public WithEvents LBL_ComponentTitle_AreaChanges As Label
+    Public WithEvents LBL_KTitle_AreaChanges As Label
+    Public WithEvents LBL_QuantityTitle_AreaChanges As Label
+    Public WithEvents _FRM_TabFolder_5 As Panel
+    Public WithEvents TAB_AreaChanges As RENVEVIATabPage
+    Public WithEvents OPT_GridCollapseAll_EntranceExits As RadioButton
+    Public WithEvents OPT_GridShowAll_EntranceExits As RadioButton
+    Public WithEvents OPT_GridCollapseToUsed_EntranceExits As RadioButton
+    Public WithEvents CHK_Entrance_User As CheckBox
+    Public WithEvents CHK_Entrance_Crane As CheckBox
+    Public WithEvents FRM_Source_EntranceExits As GroupBox
+    Public WithEvents GRD_AddLoss_EntranceExits As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_LossK_EntranceExits As Label
+    Public WithEvents LBL_ItemInfo_EntranceExits As Label
+    Public WithEvents LBL_ItemLossHeader_EntranceExits As Label
+    Public WithEvents LBL_ItemLoss_EntranceExits As Label
+    Public WithEvents IMG_Component_EntranceExits As PictureBox
+    Public WithEvents LBL_TotalK_EntranceExits As Label
+    Public WithEvents LBL_TitleTotalK_EntranceExits As Label
+    Public WithEvents _FRM_TabFolder_6 As Panel
+    Public WithEvents TAB_EntranceExits As RENVEVIATabPage
+    Public WithEvents OPT_GridCollapseAll_Others As RadioButton
+    Public WithEvents OPT_GridShowAll_Others As RadioButton
+    Public WithEvents OPT_GridCollapseToUsed_Others As RadioButton
+End Class

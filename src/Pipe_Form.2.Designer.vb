@@ -1,0 +1,57 @@
+Partial Class Pipe_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents OPT_ColorDefaults_Customize As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_Color As System.Windows.Forms.Panel
+    Public WithEvents FRM_SizeColor As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_InitialFlowUnits As CodeBase.SelteVel
+    Public WithEvents TXT_InitialFlow As System.Windows.Forms.TextBox
+    Public WithEvents CMB_FlowParameterType As CodeBase.RENVEVIAComboBox
+    Public WithEvents FRM_InitialFlow As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DisplaySize As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_DisplaySchedule As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
+    Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_SpecialCondition_Closed As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_DesignFactorHeatTransfer As System.Windows.Forms.TextBox
+    Public WithEvents TXT_DesignFactorPipeLosses As System.Windows.Forms.TextBox
+    Public WithEvents TXT_DesignFactorPipe As System.Windows.Forms.TextBox
+    Public WithEvents LBL_DesignFactorHeatTransfer As System.Windows.Forms.Label
+    Public WithEvents LBL_DesignFactorPipeLosses As System.Windows.Forms.Label
+    Public WithEvents LBL_DesignFactorPipe As System.Windows.Forms.Label
+    Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Optional As CodeBase.RENVEVIATabPage
+    Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
+    Public WithEvents LST_CostsInfo As CodeBase.RENVEVIAListBox
+    Public WithEvents BTN_SetPipeCost As System.Windows.Forms.Button
+    Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
+    Public WithEvents BTN_Constraints As System.Windows.Forms.Button
+    Public WithEvents CMB_LinkDependentToPipe As CodeBase.RENVEVIAComboBox
+    Public WithEvents OPT_Linking_DependentDesignCase As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Linking_LinkToPipe As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Linking_LinkBasis As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Linking_NoLink As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_LinkToPipe As CodeBase.RENVEVIAComboBox
+    Public WithEvents FRM_Linking As System.Windows.Forms.GroupBox
+    Public WithEvents BTN_ZeroCostInfo As System.Windows.Forms.Button
+    Public WithEvents CHK_ZeroInitialCost As System.Windows.Forms.CheckBox
+    Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_IncludeCost_ReportOnly As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_Cost As System.Windows.Forms.Panel
+    Public WithEvents OPT_Optimize_Optimize As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Optimize_DoNotOptimize As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
+    Public WithEvents LST_Constraints As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_SizeRanges As CodeBase.RENVEVIAListBox
+    Public WithEvents LBL_Constraints As System.Windows.Forms.Label
+    Public WithEvents LBL_SizeRange As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Sizing As CodeBase.RENVEVIATabPage
+End Class

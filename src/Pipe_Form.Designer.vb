@@ -1,0 +1,51 @@
+Partial Class Pipe_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents TXT_HTAreaRatio As System.Windows.Forms.TextBox
+    Public WithEvents LBL_HTAreaRatio As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_HeatTransfer As AFTTabPage
+    Public WithEvents TXT_ViscosityData As System.Windows.Forms.TextBox
+    Public WithEvents BTN_FluidProperties As System.Windows.Forms.Button
+    Public WithEvents GRD_Fluid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Public WithEvents TAB_FluidProperties As AFTTabPage
+    Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+    Public WithEvents TAB_DesignAlerts As AFTTabPage
+    Public WithEvents CHK_PartiallyFull As System.Windows.Forms.CheckBox
+    Public WithEvents TXT_PartiallyFull As System.Windows.Forms.TextBox
+    Public WithEvents LBL_PartiallyFullExplanation As System.Windows.Forms.Label
+    Public WithEvents LBL_PartiallyFull As System.Windows.Forms.Label
+    Public WithEvents FRM_PartiallyFull As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_AngleUpstream As System.Windows.Forms.TextBox
+    Public WithEvents CHK_UseStaticDownstream As System.Windows.Forms.CheckBox
+    Public WithEvents TXT_AngleDownstream As System.Windows.Forms.TextBox
+    Public WithEvents OPT_UpstreamSpecialLoss_None As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_UpstreamSpecialLoss_UseStaticPress As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_UpstreamSpecialLoss_UseMomentumMix As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_AngleUpstream As System.Windows.Forms.Label
+    Public WithEvents LBL_AngleDownstream As System.Windows.Forms.Label
+    Public WithEvents FRM_SpecialLoss As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_UsePipeElev As System.Windows.Forms.CheckBox
+    Public WithEvents BTN_ShowElevGraph As System.Windows.Forms.Button
+    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_NumIntermediateElevations As AFTComboBox
+    Public WithEvents GRD_PipeElev As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_ElevationUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_NumIntermediateElevations As System.Windows.Forms.Label
+    Public WithEvents FRM_PipeElev As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_ParallelPipes As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ParallelPipes As System.Windows.Forms.Label
+    Public WithEvents FRM_ParallelPipes As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_PipeThickness As AFTComboBox
+    Public WithEvents LBL_Sample As System.Windows.Forms.Label
+    Public WithEvents LBL_PipeThickness As System.Windows.Forms.Label
+    Public WithEvents FRM_PipeLineSize As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_SizeDefaults_Customize As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SizeDefaults_Workspace As System.Windows.Forms.RadioButton
+    Public WithEvents BTN_SetColors As System.Windows.Forms.Button
+    Public WithEvents LBL_PipeLineColor As System.Windows.Forms.Label
+    Public WithEvents LBL_PipeColor As System.Windows.Forms.Label
+    Public WithEvents FRM_PipeLineColor As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_ColorDefaults_Workspace As System.Windows.Forms.RadioButton
+End Class

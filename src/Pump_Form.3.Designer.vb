@@ -1,0 +1,53 @@
+Partial Class Pump_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents TXT_ShaftSize As System.Windows.Forms.TextBox
+    Public WithEvents FRM_ShaftSize As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
+    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
+    Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
+    Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
+    Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
+    Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
+    Public WithEvents LBL_IconSize As System.Windows.Forms.Label
+    Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
+    Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_BEPFlow_UserSpecified As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_BEPFlow_Calculated As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_MaxEffFlowRate As System.Windows.Forms.TextBox
+    Public WithEvents CMB_MaxEffFlowRateUnits As SelteVel
+    Public WithEvents FRM_BEPFlow As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_HeadCorrection_AssumeFlowAtBEP As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_HeadCorrection_BaseCorrectionOnBEP As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_HeadCorrection_WarmanDerating As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_RatedPumpSpeedRPM As System.Windows.Forms.TextBox
+    Public WithEvents LBL_RatedPumpSpeedRPM As System.Windows.Forms.Label
+    Public WithEvents FRM_Viscosity As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_EffPowerUnits As SelteVel
+    Public WithEvents GRD_EfficiencyData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_EffPowerUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
+    Public WithEvents FRM_AddEfficiencyData As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_ViscosityCorrection As System.Windows.Forms.CheckBox
+    Public WithEvents OPT_SpecialCondition_OffWithFlow As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_OffNoFlow As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_MinImpellerDia As System.Windows.Forms.TextBox
+    Public WithEvents TXT_MaxImpellerDia As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ImpellerDiaUnits As SelteVel
+    Public WithEvents LBL_MinImpellerDia As System.Windows.Forms.Label
+    Public WithEvents LBL_MaxImpellerDia As System.Windows.Forms.Label
+    Public WithEvents FRM_ImpellerDia As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Optional As AFTTabPage
+End Class

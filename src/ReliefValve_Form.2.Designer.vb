@@ -1,0 +1,56 @@
+Partial Class ReliefValve_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents GRD_TransientData_ClosingTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents FRM_TransientTab_ClosingTransient As System.Windows.Forms.Panel
+    Public WithEvents TAB_TransientData_ClosingTransient As RENVEVIATabPage
+    Public WithEvents TAB_TransientData As RENVEVIATab
+    Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Transient As RENVEVIATabPage
+    Public WithEvents OPT_SpecialCondition_Ignore As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_FailedOpen As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
+    Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
+    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
+    Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
+    Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
+    Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
+    Public WithEvents LBL_JctFrictionLoss As System.Windows.Forms.Label
+    Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_IconSize As RENVEVIAComboBox
+    Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
+    Public WithEvents LBL_IconSize As System.Windows.Forms.Label
+    Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
+    Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Optional As RENVEVIATabPage
+    Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
+    Public WithEvents LST_CostsInfo As RENVEVIAListBox
+    Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
+    Public WithEvents LST_Constraints As RENVEVIACheckedListBox
+    Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
+    Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
+    Public WithEvents BTN_Constraints As System.Windows.Forms.Button
+    Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
+    Public WithEvents LBL_Constraints As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
+    Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
+    Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+End Class

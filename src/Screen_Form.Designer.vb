@@ -1,0 +1,52 @@
+Partial Class Screen_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents LBL_AreaRatioUpstreamHeader As System.Windows.Forms.Label
+    Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label
+    Public WithEvents FRM_ScreenDimensions As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents TXT_Check As System.Windows.Forms.TextBox
+    Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
+    Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
+    Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
+    Public WithEvents TAB_Curve_LossMultipliers As AFTTabPage
+    Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
+    Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
+    Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
+    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
+    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
+    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents LBL_Loss As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
+    Public WithEvents TAB_LossModel As AFTTabPage
+    Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
+    Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
+    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
+    Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
+    Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
+    Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
+    Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
+    Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
+    Public WithEvents LBL_IconSize As System.Windows.Forms.Label
+    Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
+    Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Optional As AFTTabPage
+    Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,51 @@
+Partial Class SizingMethodAdvancedOptions_UC
+    Inherits System.Windows.Forms.UserControl
+
+    Public WithEvents TXT_InitialPenaltyMultiplier As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ContinuousPenaltiesInitialMultiplier As System.Windows.Forms.Label
+    Public WithEvents TXT_MaxBranchAndBoundDesignVars As System.Windows.Forms.TextBox
+    Public WithEvents LBL_MaxBranchAndBoundDesignVars As System.Windows.Forms.Label
+    Public WithEvents FRM_Scaling As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_ConstraintTolScaleFactor As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ConstraintTolScaleFactor As System.Windows.Forms.Label
+    Public WithEvents TXT_ConstraintScaleFactor As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ConstraintScaleFactor As System.Windows.Forms.Label
+    Public WithEvents TXT_ObjScaledValue As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ObjScaledValue As System.Windows.Forms.Label
+    Public WithEvents BTN_Sizing_Defaults As System.Windows.Forms.Button
+    Public WithEvents FRM_SizingLevelConvergence As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_AbsoluteObjConvergence As System.Windows.Forms.TextBox
+    Public WithEvents lbl_AbsoluteObjConvergence As System.Windows.Forms.Label
+    Public WithEvents TXT_RelativeObjConvergence As System.Windows.Forms.TextBox
+    Public WithEvents lbl_RelativeObjConvergence As System.Windows.Forms.Label
+    Public WithEvents FRM_GradientCalculation As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_AbsoluteFiniteDifference As System.Windows.Forms.TextBox
+    Public WithEvents lbl_AbsoluteFiniteDifference As System.Windows.Forms.Label
+    Public WithEvents TXT_RelativeFiniteDifference As System.Windows.Forms.TextBox
+    Public WithEvents lbl_RelativeFiniteDifference As System.Windows.Forms.Label
+    Friend WithEvents AdvancedControlParametersControl As DevExpress.XtraNavBar.NavBarControl
+    Friend WithEvents AdvancedControlParametersGroup As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents AdvancedControlParametersControlContainer As DevExpress.XtraNavBar.NavBarGroupControlContainer
+    Public WithEvents BTN_Advanced_Defaults As System.Windows.Forms.Button
+    Friend WithEvents FRM_GradientStepSize As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_GradientMethod As System.Windows.Forms.GroupBox
+    Friend WithEvents OPT_GradientMethodCentral As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_GradientMethodForward As System.Windows.Forms.RadioButton
+    Friend WithEvents FRM_SUDiscretePenalties As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_SUContinuousPenalties As System.Windows.Forms.GroupBox
+    Public WithEvents LBL_DiscretePenaltiesIntialMultiplier As System.Windows.Forms.Label
+    Public WithEvents TXT_DiscInitialMultiplier As System.Windows.Forms.TextBox
+    Public WithEvents LBL_DiscretePenaltiesAddlMultiplier As System.Windows.Forms.Label
+    Public WithEvents TXT_SUMultAdditional As System.Windows.Forms.TextBox
+    Public WithEvents FRM_PSConvergence As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_PSConvRelTol As System.Windows.Forms.TextBox
+    Public WithEvents TXT_PSConvAbsTol As System.Windows.Forms.TextBox
+    Public WithEvents LBL_PSConvAbsTol As System.Windows.Forms.Label
+    Public WithEvents LBL_PSConvRelTol As System.Windows.Forms.Label
+    Public WithEvents TXT_GAMutationDistribution As System.Windows.Forms.TextBox
+    Public WithEvents LBL_GAMutationDistribution As System.Windows.Forms.Label
+    Public WithEvents TXT_GACrossoverDistribution As System.Windows.Forms.TextBox
+    Public WithEvents LBL_GACrossoverDistribution As System.Windows.Forms.Label
+    Public WithEvents LBL_PSConvMaxIters As System.Windows.Forms.Label
+    Public WithEvents TXT_PSConvMaxIters As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,53 @@
+Partial Class SizingObjective_UC
+    Inherits System.Windows.Forms.UserControl
+
+    Public WithEvents FRM_EnergyCost As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_EnergyCostSource_ThisInformation As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_EnergyCostSource_CostDatabases As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_EnergyMonetaryUnit As CodeBase.SelteVel
+    Public WithEvents CMB_EnergyCostPerUnits As CodeBase.SelteVel
+    Public WithEvents TXT_EnergyCost As System.Windows.Forms.TextBox
+    Public WithEvents LBL_EnergyExplanation As System.Windows.Forms.Label
+    Public WithEvents LBL_EnergyPer As System.Windows.Forms.Label
+    Public WithEvents LBL_EnergyCost As System.Windows.Forms.Label
+    Public WithEvents FRM_SystemLife As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_MaxInitialCostUnits As CodeBase.SelteVel
+    Public WithEvents TXT_MaxInitialCost As System.Windows.Forms.TextBox
+    Public WithEvents CMB_RatePerPeriod As CodeBase.SelteVel
+    Public WithEvents TXT_InflationRate As System.Windows.Forms.TextBox
+    Public WithEvents TXT_InterestRate As System.Windows.Forms.TextBox
+    Public WithEvents CMB_SystemLifeUnits As CodeBase.SelteVel
+    Public WithEvents TXT_Life As System.Windows.Forms.TextBox
+    Public WithEvents LBL_Percent_Inflation As System.Windows.Forms.Label
+    Public WithEvents LBL_Percent_Interest As System.Windows.Forms.Label
+    Public WithEvents LBL_MaxInitialCost As System.Windows.Forms.Label
+    Public WithEvents LBL_RatePer As System.Windows.Forms.Label
+    Public WithEvents LBL_InflationRate As System.Windows.Forms.Label
+    Public WithEvents LBL_InterestRate As System.Windows.Forms.Label
+    Public WithEvents LBL_Life As System.Windows.Forms.Label
+    Public WithEvents FRM_Objective As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_Obj_Monetary As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_MinOrMax As CodeBase.AFTComboBox
+    Public WithEvents OPT_Obj_PipeAndFluidWeight As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Obj_PipeWeight As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Obj_SurfaceArea As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Obj_FlowVolume As System.Windows.Forms.RadioButton
+    Friend WithEvents FRM_CostSettings As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_AlwaysWarn As System.Windows.Forms.CheckBox
+    Friend WithEvents LSB_CostProfiles As System.Windows.Forms.ListBox
+    Public WithEvents GRD_CostTypes As CodeBase.DradaVan
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents OPT_NoSizing As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_CostReport As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_Size As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents FRM_InitialCostLimit As CodeBase.AFTCheckedGroupBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents PIC_NoSize As System.Windows.Forms.PictureBox
+    Friend WithEvents PIC_Size As System.Windows.Forms.PictureBox
+    Friend WithEvents PIC_CostReport As System.Windows.Forms.PictureBox
+    Friend WithEvents TT_DisableInfo As System.Windows.Forms.ToolTip
+    Public WithEvents CHK_LockAll As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class SizingSummary_Form
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LST_Summary As RENVEVIAListBox
+    Friend WithEvents DiagramTree1 As CodeBase.DiagramTreeView
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents mDiag As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mExpandAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCollapseAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mExpandNodeChildrenSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SSTAB_Diagram As CodeBase.RENVEVIATabPage
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pnlDiagram As System.Windows.Forms.Panel
+    Friend WithEvents IML_SSTab As System.Windows.Forms.ImageList
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Chk_CandidateSets As CheckBox
+    Friend WithEvents chk_SizeCostAssign As CheckBox
+    Friend WithEvents chk_DesignRequirements As CheckBox
+    Friend WithEvents Chk_Pipes As CheckBox
+    Friend WithEvents chk_AssignedCostDatabases As CheckBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents mExpandAllDetails As ToolStripMenuItem
+    Friend WithEvents mCollapseAllSeparator As ToolStripSeparator
+    Friend WithEvents mExpandNodeChildren As ToolStripMenuItem
+    Friend WithEvents mExpandNodeChildrenDetail As ToolStripMenuItem
+    Friend WithEvents mCollapseNodeChildrenSeparator As ToolStripSeparator
+    Friend WithEvents mCollapseNodeChildren As ToolStripMenuItem
+    Friend WithEvents mShowParentNodesSeparator As ToolStripSeparator
+    Friend WithEvents mCopyDatatoClipBoardTree As ToolStripMenuItem
+    Friend WithEvents mCopyDatatoClipBoardNode As ToolStripMenuItem
+    Friend WithEvents mShowParentNodes As ToolStripMenuItem
+    Friend WithEvents mCopyDatatoClipBoardTreeSeparator As ToolStripSeparator
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents Bar3 As DevExpress.XtraBars.Bar
+    Friend WithEvents tbiCollapse As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbiExpandNodeMenu As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents tbiExpandTreeMenu As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents tbiPrintPreview As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbiStatus As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents tbiExpandCurrentNode As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbiExpandCurrentNodeAndDetails As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbiExpandTreeAllNodesOnly As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbiExpandTreeAllNodesAndDetails As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbiZoomFit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbiZoom100 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbiZoomGlobalTrack As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemZoomTrackBar1 As DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar
+    Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem
+End Class

@@ -1,0 +1,50 @@
+Partial Class Spray_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
+    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
+    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
+    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
+    Public WithEvents LBL_Sparger As System.Windows.Forms.Label
+    Public WithEvents LBL_Loss As System.Windows.Forms.Label
+    Public WithEvents LBL_FlowArea As System.Windows.Forms.Label
+    Public WithEvents LBL_SprinklerPer As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
+    Public WithEvents TAB_LossModel As AFTTabPage
+    Public WithEvents CMB_ElevDeltaUnits As SelteVel
+    Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
+    Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Public WithEvents TAB_PipeLosses As AFTTabPage
+    Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_StartTransient_DualCyclic As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
+    Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
+    Public WithEvents TAB_Event_FirstEvent As AFTTabPage
+    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,26 @@
+Partial Class Venturi_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
+    Public WithEvents LBL_Constraints As System.Windows.Forms.Label
+    Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Sizing As CodeBase.AFTTabPage
+    Public WithEvents BTN_ClearText As System.Windows.Forms.Button
+    Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
+    Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Notes As CodeBase.AFTTabPage
+    Public WithEvents LST_Undefined As CodeBase.AFTListBox
+    Public WithEvents LBL_Undefined As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Status As CodeBase.AFTTabPage
+    Public WithEvents TAB_Specs As CodeBase.AFTTab
+    Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
+    Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
+    Public WithEvents LBL_SameAs As System.Windows.Forms.Label
+    Public WithEvents LBL_Name As System.Windows.Forms.Label
+    Public WithEvents LBL_CustomList As System.Windows.Forms.Label
+End Class

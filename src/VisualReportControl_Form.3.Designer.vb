@@ -1,0 +1,55 @@
+Partial Class VisualReportControl_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents BTN_Fonts_Data As Button
+    Public WithEvents BTN_Fonts_Title As Button
+    Public WithEvents BTN_Fonts_Legend As Button
+    Public WithEvents LBL_Font_Data As Label
+    Public WithEvents LBL_Font_Title As Label
+    Public WithEvents LBL_Font_Legend As Label
+    Public WithEvents LBL_LegendFontCaption As Label
+    Public WithEvents LBL_TitleFontCaption As Label
+    Public WithEvents LBL_TextFontCaption As Label
+    Public WithEvents FRM_NumberFormat As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_Digits As CodeBase.AFTComboBox
+    Public WithEvents LBL_Digits As System.Windows.Forms.Label
+    Public WithEvents LBL_InOutDescription_GeneralDisplay As System.Windows.Forms.Label
+    Public WithEvents TAB_DisplayParameters As CodeBase.AFTTabPage
+    Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
+    Friend WithEvents LVW_OutParamDescription As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Public WithEvents FRM_JctResults As System.Windows.Forms.GroupBox
+    Public WithEvents BTN_SelectJctParameters_None As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectJctParameters_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectJctParameters_Invert As System.Windows.Forms.Button
+    Public WithEvents FRM_PipeResults As System.Windows.Forms.GroupBox
+    Public WithEvents BTN_SelectPipeParameters_None As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectPipeParameters_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectPipeParameters_Invert As System.Windows.Forms.Button
+    Public WithEvents OPT_FilterParams_OutputControl As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_FilterParams_AllAvailable As System.Windows.Forms.RadioButton
+    Public WithEvents TAB_Output As CodeBase.AFTTab
+    Public WithEvents ComboBoxNumberofConditions As CodeBase.AFTComboBox
+    Public WithEvents LabelNumberofConditions As System.Windows.Forms.Label
+    Public WithEvents ButtonGenerateColorMap As System.Windows.Forms.Button
+    Public WithEvents LabelHeaderColorMapMax As System.Windows.Forms.Label
+    Public WithEvents LabelColorMapMaxValue As System.Windows.Forms.Label
+    Public WithEvents LabelColorMapMinValue As System.Windows.Forms.Label
+    Public WithEvents LabelHeaderColorMapMin As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxDataOptions As System.Windows.Forms.GroupBox
+    Public WithEvents ButtonReverseColorSpread As System.Windows.Forms.Button
+    Public WithEvents GRD_DisplayPipes As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents btnSelectSpcPipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectNonePipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectAllPipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectInvertPipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectWrkPipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectSpcJcts As System.Windows.Forms.Button
+    Public WithEvents btnSelectNoneJcts As System.Windows.Forms.Button
+    Public WithEvents btnSelectAllJcts As System.Windows.Forms.Button
+    Public WithEvents btnSelectInvertJcts As System.Windows.Forms.Button
+    Public WithEvents btnSelectWrkJcts As System.Windows.Forms.Button
+    Friend WithEvents txtSearchP As CodeBase.AFTTextBoxSearch
+    Public WithEvents BTN_WorkSpcPipe As System.Windows.Forms.Button
+End Class

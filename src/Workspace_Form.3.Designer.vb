@@ -1,0 +1,56 @@
+Partial Class Workspace_Form
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SetAllJunctionColorsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlUndefined As System.Windows.Forms.Panel
+    Friend WithEvents pnlDiagram As RENVEVIAPanel
+    Friend WithEvents DiagramRenumber As Northwoods.Go.GoOverview
+    Friend WithEvents IMGToolbox28 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox29 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents LBL_AlertText As System.Windows.Forms.Label
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents StandaloneBarDockControl1 As DevExpress.XtraBars.StandaloneBarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents SBR As DevExpress.XtraBars.Bar
+    Friend WithEvents BarEditItem1 As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemTextEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
+    Friend WithEvents tb_ZoomGlobalTrack As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemZoomTrackBar1 As DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar
+    Friend WithEvents BarSubItem1 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarListItem1 As DevExpress.XtraBars.BarListItem
+    Friend WithEvents RenveviaLabelPoweredBy1 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents RepositoryItemHyperLinkEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
+    Friend WithEvents tb_Zoom100 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SB_PipeInfo As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents SBR_Text As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents SB_JunctionInfo As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents LBL_ColoredPipes As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BTN_AlertText As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tb_ZoomFit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarStaticItem5 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BTN_Record As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents UndefinedObjectsForm1 As UndefinedObjects_UC
+    Friend WithEvents Splitter_Undefined As System.Windows.Forms.Splitter
+    Friend WithEvents DockManager1 As DevExpress.XtraBars.Docking.DockManager
+    Friend WithEvents DockPanel1 As DevExpress.XtraBars.Docking.DockPanel
+    Friend WithEvents DockPanel1_Container As DevExpress.XtraBars.Docking.ControlContainer
+    Friend WithEvents BarAndDockingController1 As DevExpress.XtraBars.BarAndDockingController
+    Friend WithEvents DocumentManager1 As DevExpress.XtraBars.Docking2010.DocumentManager
+    Friend WithEvents TabbedView1 As DevExpress.XtraBars.Docking2010.Views.Tabbed.TabbedView
+    Friend WithEvents DockPanel2 As DevExpress.XtraBars.Docking.DockPanel
+    Friend WithEvents DockPanel2_Container As DevExpress.XtraBars.Docking.ControlContainer
+    Friend WithEvents DocumentGroup1 As DevExpress.XtraBars.Docking2010.Views.Tabbed.DocumentGroup
+    Friend WithEvents Document1 As DevExpress.XtraBars.Docking2010.Views.Tabbed.Document
+    Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
+    Public WithEvents PIC_TimeStep_WS As Panel
+    Public WithEvents SLD_TimeStep_WS As System.Windows.Forms.TrackBar
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Public WithEvents BTN_TimeStep_BackOne As System.Windows.Forms.Button
+    Public WithEvents BTN_TimeStep_ToEnd As System.Windows.Forms.Button
+    Public WithEvents BTN_TimeStep_ToBeginning As System.Windows.Forms.Button
+    Public WithEvents BTN_TimeStep_ForwardOne As System.Windows.Forms.Button
+    Public WithEvents LBL_TimeStep_WS As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+End Class

@@ -1,0 +1,50 @@
+Partial Class Workspace_Layers_PipeJunction_UC
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents RepositoryItemTrackBar2 As DevExpress.XtraEditors.Repository.RepositoryItemTrackBar
+    Friend WithEvents clr_JctColorHeader As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents clr_PipeColorHeader As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents BehaviorManager1 As DevExpress.Utils.Behaviors.BehaviorManager
+    Friend WithEvents tbr_PipeThicknessHeader As DevExpress.XtraEditors.TrackBarControl
+    Friend WithEvents tbr_JctSizeHeader As DevExpress.XtraEditors.TrackBarControl
+    Friend WithEvents clh_txt_FilterJcts As DevExpress.XtraEditors.SearchControl
+    Friend WithEvents clh_chk_AllJcts As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents clh_chk_AllPipes As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents clh_txt_FilterPipes As DevExpress.XtraEditors.SearchControl
+    Friend WithEvents ToolStrip_PipesChecked As ToolStrip
+    Friend WithEvents ts_ShowCheckedPipes As ToolStripButton
+    Friend WithEvents tb_ShowAllPipes As ToolStripButton
+    Friend WithEvents tb_PipesChecked As ToolStripLabel
+    Friend WithEvents ToolStrip_JctsChecked As ToolStrip
+    Friend WithEvents tb_ShowCheckedJcts As ToolStripButton
+    Friend WithEvents tb_ShowAllJcts As ToolStripButton
+    Friend WithEvents tb_JctsChecked As ToolStripLabel
+    Friend WithEvents ImageCollection1 As DevExpress.Utils.ImageCollection
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents AftPanel1 As AFTPanel
+    Friend WithEvents lbl_JctSizeDefault As Label
+    Friend WithEvents tbr_JctSizeDefault As DevExpress.XtraEditors.TrackBarControl
+    Friend WithEvents lbl_PipeColorDefault As Label
+    Friend WithEvents lbl_PipeThicknessDefault As Label
+    Friend WithEvents tbr_PipeThicknessDefault As DevExpress.XtraEditors.TrackBarControl
+    Friend WithEvents lbl_JctSizeDefaultValue As Label
+    Friend WithEvents lbl_PipeThicknessDefaultValue As Label
+    Friend WithEvents clr_PipeColorDefault As DevExpress.XtraEditors.ColorPickEdit
+    Friend WithEvents RepositoryItemCheckEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents RepositoryItemCheckEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents chk_ShowOtherScenarioObjects As CheckBox
+    Friend WithEvents tb_DefaultsJct As ToolStripDropDownButton
+    Friend WithEvents tb_DefaultsPipe As ToolStripDropDownButton
+    Friend WithEvents tb_DefaultsPipeUser As ToolStripMenuItem
+    Friend WithEvents tb_DefaultsPipeAFT As ToolStripMenuItem
+    Friend WithEvents tb_DefaultsJctUser As ToolStripMenuItem
+    Friend WithEvents tb_DefaultsJctAFT As ToolStripMenuItem
+    Friend WithEvents tb_DefaultsPipeLayer As ToolStripMenuItem
+    Friend WithEvents tb_DefaultsJctLayer As ToolStripMenuItem
+    Friend WithEvents btn_Defaults As AFTButtonSplit
+    Friend WithEvents mDefaults As ContextMenuStrip
+    Friend WithEvents m_DefaultsUser As ToolStripMenuItem
+    Friend WithEvents m_DefaultsAFT As ToolStripMenuItem
+    Friend WithEvents mPipeSelection As ContextMenuStrip
+End Class

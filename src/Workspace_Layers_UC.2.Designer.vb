@@ -1,0 +1,57 @@
+Partial Class Workspace_Layers_UC
+	Inherits DevExpress.XtraEditors.XtraUserControl
+
+	Friend WithEvents StandaloneBarDockControl1 As DevExpress.XtraBars.StandaloneBarDockControl
+	Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+	Friend WithEvents BarTop As DevExpress.XtraBars.Bar
+	Friend WithEvents bbNewLayerSet As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbRenameLayerSet As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbDuplicateLayerSet As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbDeleteLayerSet As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+	Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+	Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+	Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+	Friend WithEvents pnlLayerGroup As DevExpress.XtraEditors.GroupControl
+	Friend WithEvents panelLayers As System.Windows.Forms.Panel
+	Friend WithEvents TabTop As DevExpress.XtraTab.XtraTabControl
+	Friend WithEvents StandaloneBarDockControl2 As DevExpress.XtraBars.StandaloneBarDockControl
+	Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
+	Friend WithEvents TreeList_Layer As DevExpress.XtraTreeList.TreeList
+	Friend WithEvents BarBottom As DevExpress.XtraBars.Bar
+	Friend WithEvents bbl_NewLayer As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_MoveLayerUp As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_MoveLayerDown As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_EditLayer As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_RenameLayer As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_DuplicateLayer As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_DeleteLayer As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents TreelistLayerOptionsEdit As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
+	Friend WithEvents PanelLayer As System.Windows.Forms.Panel
+	Friend WithEvents BarButtonItem3 As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents BarButtonItem4 As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tab2 As DevExpress.XtraTab.XtraTabPage
+	Friend WithEvents RepositoryItemButtonEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
+	Friend WithEvents treelistLayerSetKeepView As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+	Friend WithEvents cl_Layer As DevExpress.XtraTreeList.Columns.TreeListColumn
+	Friend WithEvents cl_Options As DevExpress.XtraTreeList.Columns.TreeListColumn
+	Friend WithEvents clLayerName As DevExpress.XtraTreeList.Columns.TreeListColumn
+	Friend WithEvents clCapture As DevExpress.XtraTreeList.Columns.TreeListColumn
+	Friend WithEvents treelistLayerSetCapture As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
+	Friend WithEvents TreelistLayerSettingsEdit As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
+	Friend WithEvents treelistLayerListKeepView As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+	Friend WithEvents treelistLayerImageEdit As DevExpress.XtraEditors.Repository.RepositoryItemImageEdit
+	Friend WithEvents ImageCollection1 As DevExpress.Utils.ImageCollection
+	Friend WithEvents mLayerSets As DevExpress.XtraBars.PopupMenu
+	Friend WithEvents mLayer As DevExpress.XtraBars.PopupMenu
+	Friend WithEvents Splitter1 As Splitter
+	Friend WithEvents RepositoryItemImageComboBox1 As DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox
+	Friend WithEvents PIC_PencilIcon As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+	Friend WithEvents BarSubItem1 As DevExpress.XtraBars.BarSubItem
+	Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_CollapseExpandLayers As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_ShowHideLayer As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_ShowAllPipesAndJunctions As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents bbl_CollapseTree As DevExpress.XtraBars.BarButtonItem
+End Class
