@@ -576,7 +576,7 @@ Partial Module AFTAPI
             AFTAPISetPipeValue(PipeTag, AFTAPIParameters.APIParamPipeInput.ID, tPipeID)
 
         End Function
-        Public Function AFTAPISetFluid(Fluid As AFTStandardFluids, Temperature As Double) As String Implements IAFTAPI.AFTAPISetFluid
+        Public Function AFTAPISetFluid(Fluid As RENVEVIAStandardFluids, Temperature As Double) As String Implements IAFTAPI.AFTAPISetFluid
             'Default the output to nothing
             AFTAPISetFluid = Nothing
 

@@ -2,7 +2,7 @@ Option Explicit On
 
 Imports System.Runtime.CompilerServices
 Imports RENVEVIA
-Imports AFTAPI
+Imports CodeBase.AFTAPI
 
 
 Partial Public Module AFTAPIParameters

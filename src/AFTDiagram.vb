@@ -469,7 +469,7 @@ Imports Northwoods.Go.Draw
 
         ' Single annotations, graph annotations and pre-paste objects stop at the paper edge (0)
         ' instead of the 16 unit margin.
-        If Selection.Count = 1 And (TypeOf Selection.First Is AFTView_Annotation Or TypeOf Selection.First Is AFTView_GraphAnnotation Or TypeOf Selection.First Is AFTView_PrePaste) Then
+        If Selection.Count = 1 And (TypeOf Selection.First Is AFTView_Annotation Or TypeOf Selection.First Is AFTView_GraphAnnotation Or TypeOf Selection.First Is RENVEVIAView_PrePaste) Then
             'Special case for AFT annotations: They should be confined within the paper (but not necessarily below the grid)
             If r.Left <= 0 AndAlso (offset.Width < 0) Then offset.Width = 0
             If r.Top <= 0 AndAlso (offset.Height < 0) Then offset.Height = 0
@@ -951,7 +951,7 @@ Imports Northwoods.Go.Draw
         Return tSize
     End Function
 
-    Friend Property PrintAreaSizer As AFTView_PrintArea = New AFTView_PrintArea(Me)
+    Friend Property PrintAreaSizer As RENVEVIAView_PrintArea = New RENVEVIAView_PrintArea(Me)
     Friend PrintAreaMover As MoveHandleObj
 
     Dim CurrentPaperSize As Size

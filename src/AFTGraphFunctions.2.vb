@@ -6,7 +6,6 @@ Imports System.Drawing
 #End Region
 
 Partial Module AFTGraphFunctions
-    Dim PumpTypeText As String
 
 #Region "   Pump versus System"
 

@@ -5,6 +5,6 @@ Public Class AFTToolstripRendererSystem
     Inherits ToolStripProfessionalRenderer
 
     Public Sub New()
-        MyBase.New(New AFTColorTableSystem)
+        MyBase.New(New RENVEVIAColorTableSystem)
     End Sub
 End Class

@@ -5,6 +5,6 @@ Public Class AFTToolstripRendererXP
     Inherits ToolStripProfessionalRenderer
 
     Public Sub New()
-        MyBase.New(New AFTColorTableXP)
+        MyBase.New(New RENVEVIAColorTableXP)
     End Sub
 End Class

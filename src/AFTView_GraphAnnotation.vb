@@ -11,10 +11,6 @@ Partial Module Graphics
 
 #Region " Members "
 
-        Private ReplotInitiated As Boolean
-
-        Private Property UndefinedIcon As PictureBox
-
 #End Region
 
 #Region " Methods "

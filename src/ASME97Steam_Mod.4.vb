@@ -6,9 +6,7 @@ Imports CodeBase.Units_Mod
 Partial Module ASME97Steam_Mod
 
     Private Const TMAX As Double = 1073.15
-    Private Const T5max As Double = 2273.15
     Private Const T23max As Double = 863.15
-    Private Const P5max As Double = 10.0#
     Private Const T_HvMax As Double = 508.15
     Private Const HvatTmin As Double = 2500.9
 

@@ -6,7 +6,6 @@ Partial Module ASME97Steam_Mod
 #Region " Constant Decls "
   'Physical constants
   'Constants
-  Const P5max As Double = 10.0
   'Reducing values for the backward equations p(h,s)
   Const HStar1_BWHS As Double = 3400.0
   Const SStar1_BWHS As Double = 7.6

@@ -36,8 +36,6 @@ Partial Module ASME97Steam_Mod
 
     Const SmallN3a3b_3 As Double = -0.0219921901054187   'MPa^-1
 
-    Const SmallN3a3b_4 As Double = 0.000087513168600995    'MPa^-2
-
     Private Function GetSubRegion97(ByRef Region As Integer, ByRef Property1Type As Integer, ByRef Property1 As Double, ByRef Property2Type As Integer, ByRef Property2 As Double) As Integer
         '**********************************************************************************************************
         'Check region 1 & 2 boundares.  This is the boundary between regions 2 and 3.  Not all boundaries required

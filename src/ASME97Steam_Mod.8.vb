@@ -10,11 +10,6 @@ Partial Module ASME97Steam_Mod
     ''' Property2 is 6.
     ''' </summary>
     Private Const SStar2_BWPS2c As Double = 2.9251
-    ''' <summary>
-    ''' This is the divisor for Property2Value in the region 3, subregion 4 density sum when
-    ''' Property2 is 3.
-    ''' </summary>
-    Private Const HStar3_BWVPHa As Double = 2100
 
 
     ''' <summary>

@@ -31,7 +31,6 @@ Partial Module ASME97Steam_Mod
     ''' </summary>
     Const T5max = TMAX + 1200 'Maximum Region 5 Temperature, K
     Const PMAX = 100.0 ' Maximum Pressure, MPa
-    Const P5max = 10.0 ' Mpa
     ''' <summary>
     ''' J/g-K equals kJ/kg-K, which is why the results come out in kJ/kg without extra scaling.
     ''' </summary>
@@ -104,6 +103,10 @@ Partial Module ASME97Steam_Mod
     Const HStar3_BWPHb = 2800.0 'kJ/kg
     Const PStar3_BWVPHa = 100.0 ' MPa, used back wards, scaling factor  /NIST/
     Const VStar3_BWVPHa = 0.0028 'cubic m/kg
+    ''' <summary>
+    ''' This is the divisor for Property2Value in the region 3, subregion 4 density sum when
+    ''' Property2 is 3.
+    ''' </summary>
     Const HStar3_BWVPHa = 2100.0 'kJ/kg
     Const PStar3_BWVPHb = 100.0 ' MPa, used back wards, scaling factor  /NIST/
     Const VStar3_BWVPHb = 0.0088 'cubic m/kg

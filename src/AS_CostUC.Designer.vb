@@ -50,7 +50,7 @@ Partial Class AS_CostUC
 	Public WithEvents OPT_Strategy_GradientBased As System.Windows.Forms.RadioButton
 	Public WithEvents BTN_Advanced As System.Windows.Forms.Button
 	Public WithEvents BTN_Default As System.Windows.Forms.Button
-    Public WithEvents CMB_OptimizationMethod As CodeBase.AFTComboBox
+    Public WithEvents CMB_OptimizationMethod As CodeBase.RENVEVIAComboBox
 	Public WithEvents LBL_OptimizationMethod As System.Windows.Forms.Label
 	Public WithEvents FRM_Parameters As System.Windows.Forms.GroupBox
 	Public WithEvents OPT_Optimize_DoNotOptimize As System.Windows.Forms.RadioButton
@@ -59,11 +59,11 @@ Partial Class AS_CostUC
 	Public WithEvents OPT_Optimize_Continuous As System.Windows.Forms.RadioButton
 	Public WithEvents FRM_Optimize As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_DependentDesignCase As System.Windows.Forms.CheckBox
-	Public WithEvents LST_ObjectivesExclusive As CodeBase.AFTListBox
+	Public WithEvents LST_ObjectivesExclusive As CodeBase.RENVEVIAListBox
 	Public WithEvents OPT_Objective_Maximize As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_Objective_Minimize As System.Windows.Forms.RadioButton
-    Public WithEvents LST_Objectives As CodeBase.AFTCheckedListBox
-    Public WithEvents CMB_ObjectiveType As CodeBase.AFTComboBox
+    Public WithEvents LST_Objectives As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents CMB_ObjectiveType As CodeBase.RENVEVIAComboBox
 	Public WithEvents FRM_Objective As System.Windows.Forms.GroupBox
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
     Friend WithEvents cmSameAsParent As System.Windows.Forms.ContextMenuStrip
@@ -124,7 +124,7 @@ Partial Class AS_CostUC
         Me.OPT_Strategy_GradientBased = New System.Windows.Forms.RadioButton
         Me.BTN_Advanced = New System.Windows.Forms.Button
         Me.BTN_Default = New System.Windows.Forms.Button
-        Me.CMB_OptimizationMethod = New CodeBase.AFTComboBox
+        Me.CMB_OptimizationMethod = New CodeBase.RENVEVIAComboBox
         Me.LBL_OptimizationMethod = New System.Windows.Forms.Label
         Me.FRM_Optimize = New System.Windows.Forms.GroupBox
         Me.OPT_Optimize_DoNotOptimize = New System.Windows.Forms.RadioButton
@@ -133,11 +133,11 @@ Partial Class AS_CostUC
         Me.OPT_Optimize_Continuous = New System.Windows.Forms.RadioButton
         Me.CHK_DependentDesignCase = New System.Windows.Forms.CheckBox
         Me.FRM_Objective = New System.Windows.Forms.GroupBox
-        Me.LST_ObjectivesExclusive = New CodeBase.AFTListBox
+        Me.LST_ObjectivesExclusive = New CodeBase.RENVEVIAListBox
         Me.OPT_Objective_Maximize = New System.Windows.Forms.RadioButton
         Me.OPT_Objective_Minimize = New System.Windows.Forms.RadioButton
-        Me.LST_Objectives = New CodeBase.AFTCheckedListBox
-        Me.CMB_ObjectiveType = New CodeBase.AFTComboBox
+        Me.LST_Objectives = New CodeBase.RENVEVIACheckedListBox
+        Me.CMB_ObjectiveType = New CodeBase.RENVEVIAComboBox
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.cmSameAsParent = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mOptimizationType = New System.Windows.Forms.ToolStripMenuItem

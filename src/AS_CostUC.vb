@@ -71,7 +71,7 @@ Partial Friend Class AS_CostUC
             ' Without a known unit the life is shown blank rather than as a number with no unit.
             If CommonStrings.UnitsExist(.SystemLifeUnits) Then
                 TXT_Life.Text = CommonStrings.ConvertToString(.SystemLife)
-                CMB_SystemLifeUnits.AFTListSetSelectedItem(.SystemLifeUnits)
+                CMB_SystemLifeUnits.RENVEVIAListSetSelectedItem(.SystemLifeUnits)
             Else
                 TXT_Life.Text = ""
             End If
@@ -469,7 +469,7 @@ Partial Friend Class AS_CostUC
         If EXE_Mode Then On Error Resume Next
 
         Dim ObjType As Integer
-        ObjType = CMB_ObjectiveType.AFTListSelectedValue
+        ObjType = CMB_ObjectiveType.RENVEVIAListSelectedValue
 
         ' In energy-only use the category is always monetary. Index 0 is monetary because
         ' LoadOptimizationObjectives adds categories starting from monetary.
@@ -489,16 +489,16 @@ Partial Friend Class AS_CostUC
                         ' added inside that range appears here too. Operation is added separately
                         ' so it comes last.
                         For ObjCostType As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeMaintenance
-                            .AFTListAdd(GetObjectiveCostTypeName(ObjCostType), ObjCostType)
+                            .RENVEVIAListAdd(GetObjectiveCostTypeName(ObjCostType), ObjCostType)
                         Next ObjCostType
                     End If
 
-                    .AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation), optobjCostTypeEnum.optobjCostTypeOperation)
+                    .RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation), optobjCostTypeEnum.optobjCostTypeOperation)
                     .BindEnd()
                     ' Energy-only offers operation cost alone and checks it, so an energy-only
                     ' cost always has a cost type.
                     If FormUsage = optctrlFormUsageEnergyOnly Then
-                        .SetItemChecked(.AFTListGetIndex(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation)), True)
+                        .SetItemChecked(.RENVEVIAListGetIndex(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation)), True)
                     End If
                     .Visible = True
                 End With
@@ -517,7 +517,7 @@ Partial Friend Class AS_CostUC
                 With LST_ObjectivesExclusive
                     .BindStart()
                     For ObjCostType As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeFlowVolume To optobjCostTypeEnum.optobjCostType_System_Removal_Rate
-                        .AFTListAdd(GetObjectiveCostTypeName(ObjCostType), ObjCostType)
+                        .RENVEVIAListAdd(GetObjectiveCostTypeName(ObjCostType), ObjCostType)
                     Next
                     .Visible = True
                     .BindEnd()
@@ -696,7 +696,7 @@ Partial Friend Class AS_CostUC
             End Select
 
             ' AFTListGetIndex gives -1 when the method is not in the current list.
-            CMB_OptimizationMethod.SelectedIndex = CMB_OptimizationMethod.AFTListGetIndex(.Method)
+            CMB_OptimizationMethod.SelectedIndex = CMB_OptimizationMethod.RENVEVIAListGetIndex(.Method)
 
             Select Case .MinMaxFlag
                 Case 0
@@ -708,23 +708,23 @@ Partial Friend Class AS_CostUC
             Call LoadOptimizationObjectives()
 
             'This is the type of objective (besides nothing)
-            CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.AFTListGetIndex(.ObjectiveCategory)
+            CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.RENVEVIAListGetIndex(.ObjectiveCategory)
             If CMB_ObjectiveType.SelectedIndex = -1 Then CMB_ObjectiveType.SelectedIndex = 0
 
             ' Stored cost types are matched by value, not position, so their order in the data
             ' does not matter.
             If .ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary Then
-                For ObjIndex = 0 To LST_Objectives.AFTList.Count - 1
+                For ObjIndex = 0 To LST_Objectives.RENVEVIAList.Count - 1
                     For j = 1 To .NumObjectiveCostTypes
-                        If LST_Objectives.AFTList(ObjIndex).Value = .ObjectiveCostType(j) Then
+                        If LST_Objectives.RENVEVIAList(ObjIndex).Value = .ObjectiveCostType(j) Then
                             LST_Objectives.SetItemChecked(ObjIndex, True)
                         End If
                     Next j
                 Next ObjIndex
             Else
-                For ObjIndex = 0 To LST_ObjectivesExclusive.AFTList.Count - 1
+                For ObjIndex = 0 To LST_ObjectivesExclusive.RENVEVIAList.Count - 1
                     For j = 1 To .NumObjectiveCostTypes
-                        If LST_ObjectivesExclusive.AFTList(ObjIndex).Value = .ObjectiveCostType(j) Then
+                        If LST_ObjectivesExclusive.RENVEVIAList(ObjIndex).Value = .ObjectiveCostType(j) Then
                             LST_ObjectivesExclusive.SetSelected(ObjIndex, True)
                         End If
                     Next j
@@ -773,21 +773,21 @@ Partial Friend Class AS_CostUC
 
             Call LoadOptimizationObjectives(EnergyOnly)
 
-            CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.AFTListGetIndex(.CostDataType)
+            CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.RENVEVIAListGetIndex(.CostDataType)
             If CMB_ObjectiveType.SelectedIndex = -1 Then CMB_ObjectiveType.SelectedIndex = 0
 
             If .CostDataType = optobjCategoryEnum.optobjCatMonetary Then
-                For ObjIndex = 0 To LST_Objectives.AFTList.Count - 1
+                For ObjIndex = 0 To LST_Objectives.RENVEVIAList.Count - 1
                     For j = 1 To .NumCostTypes
-                        If LST_Objectives.AFTList(ObjIndex).Value = .CostType(j) Then
+                        If LST_Objectives.RENVEVIAList(ObjIndex).Value = .CostType(j) Then
                             LST_Objectives.SetItemChecked(ObjIndex, True)
                         End If
                     Next j
                 Next ObjIndex
             Else
-                For ObjIndex = 0 To LST_ObjectivesExclusive.AFTList.Count - 1
+                For ObjIndex = 0 To LST_ObjectivesExclusive.RENVEVIAList.Count - 1
                     For j = 1 To .NumCostTypes
-                        If LST_ObjectivesExclusive.AFTList(ObjIndex).Value = .CostType(j) Then
+                        If LST_ObjectivesExclusive.RENVEVIAList(ObjIndex).Value = .CostType(j) Then
                             LST_ObjectivesExclusive.SetSelected(ObjIndex, True)
                         End If
                     Next j
@@ -833,7 +833,7 @@ Partial Friend Class AS_CostUC
             With CMB_OptimizationMethod
                 ' With no method selected, the stored method is kept.
                 If .SelectedIndex >= 0 Then
-                    OptimizationData.Method = CMB_OptimizationMethod.AFTListSelectedValue()
+                    OptimizationData.Method = CMB_OptimizationMethod.RENVEVIAListSelectedValue()
                 End If
             End With
 
@@ -843,24 +843,24 @@ Partial Friend Class AS_CostUC
                 .MinMaxFlag = 1
             End If
 
-            .ObjectiveCategory = CMB_ObjectiveType.AFTListSelectedValue
+            .ObjectiveCategory = CMB_ObjectiveType.RENVEVIAListSelectedValue
 
             ' Cost types are rebuilt from 1 in list order. The ObjectiveCostType array must hold
             ' as many entries as the list has items.
             .NumObjectiveCostTypes = 0
             Dim objindex As Integer
             If .ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary Then
-                For objindex = 0 To LST_Objectives.AFTList.Count - 1
+                For objindex = 0 To LST_Objectives.RENVEVIAList.Count - 1
                     If LST_Objectives.GetItemChecked(objindex) Then
                         .NumObjectiveCostTypes = .NumObjectiveCostTypes + 1
-                        .ObjectiveCostType(.NumObjectiveCostTypes) = LST_Objectives.AFTList(objindex).Value
+                        .ObjectiveCostType(.NumObjectiveCostTypes) = LST_Objectives.RENVEVIAList(objindex).Value
                     End If
                 Next
             Else
-                For objindex = 0 To LST_ObjectivesExclusive.AFTList.Count - 1
+                For objindex = 0 To LST_ObjectivesExclusive.RENVEVIAList.Count - 1
                     If LST_ObjectivesExclusive.GetSelected(objindex) Then
                         .NumObjectiveCostTypes = .NumObjectiveCostTypes + 1
-                        .ObjectiveCostType(.NumObjectiveCostTypes) = LST_ObjectivesExclusive.AFTList(objindex).Value
+                        .ObjectiveCostType(.NumObjectiveCostTypes) = LST_ObjectivesExclusive.RENVEVIAList(objindex).Value
                     End If
                 Next
             End If
@@ -945,21 +945,21 @@ Partial Friend Class AS_CostUC
                 CostData.CostMode = costcalcmodeEnum.costcalcDoNotCalc
             End If
 
-            .CostDataType = CMB_ObjectiveType.AFTListSelectedValue
+            .CostDataType = CMB_ObjectiveType.RENVEVIAListSelectedValue
             .NumCostTypes = 0
             Dim objindex As Integer
             If .CostDataType = optobjCategoryEnum.optobjCatMonetary Then
-                For objindex = 0 To LST_Objectives.AFTList.Count - 1
+                For objindex = 0 To LST_Objectives.RENVEVIAList.Count - 1
                     If LST_Objectives.GetItemChecked(objindex) Then
                         .NumCostTypes = .NumCostTypes + 1
-                        .CostType(.NumCostTypes) = LST_Objectives.AFTList(objindex).Value
+                        .CostType(.NumCostTypes) = LST_Objectives.RENVEVIAList(objindex).Value
                     End If
                 Next
             Else
-                For objindex = 0 To LST_ObjectivesExclusive.AFTList.Count - 1
+                For objindex = 0 To LST_ObjectivesExclusive.RENVEVIAList.Count - 1
                     If LST_ObjectivesExclusive.GetSelected(objindex) Then
                         .NumCostTypes = .NumCostTypes + 1
-                        .CostType(.NumCostTypes) = LST_ObjectivesExclusive.AFTList(objindex).Value
+                        .CostType(.NumCostTypes) = LST_ObjectivesExclusive.RENVEVIAList(objindex).Value
                     End If
                 Next
             End If
@@ -1026,7 +1026,7 @@ Partial Friend Class AS_CostUC
             For ObjType = optobjCategoryEnum.optobjCatMonetary To thisTypeOnly
                 txt = GetObjectiveCategoryName(ObjType)
                 If Not String.IsNullOrEmpty(txt) Then
-                    .AFTListAdd(txt, ObjType)
+                    .RENVEVIAListAdd(txt, ObjType)
                 End If
             Next ObjType
             .BindEnd()
@@ -1039,11 +1039,11 @@ Partial Friend Class AS_CostUC
     ''' </summary>
     Private Function SystemLifeEnabled() As Boolean
         Dim objIndex As Integer = 0
-        Dim CostListBox As AFTCheckedListBox = LST_Objectives
+        Dim CostListBox As RENVEVIACheckedListBox = LST_Objectives
         SystemLifeEnabled = False
         If CostListBox.Visible = True Then
-            For objIndex = 0 To CostListBox.AFTList.Count - 1
-                Select Case LST_Objectives.AFTList(objIndex).Value
+            For objIndex = 0 To CostListBox.RENVEVIAList.Count - 1
+                Select Case LST_Objectives.RENVEVIAList(objIndex).Value
                     Case optobjCostTypeEnum.optobjCostTypeMaintenance _
                         , optobjCostTypeEnum.optobjCostTypeOperation
                         If CostListBox.GetItemChecked(objIndex) Then
@@ -1060,11 +1060,11 @@ Partial Friend Class AS_CostUC
     ''' </summary>
     Private Function EnergyFixedCostRequired() As Boolean
         Dim objIndex As Integer = 0
-        Dim CostListBox As AFTCheckedListBox = LST_Objectives
+        Dim CostListBox As RENVEVIACheckedListBox = LST_Objectives
         EnergyFixedCostRequired = False
         If CostListBox.Visible = True Then
-            For objIndex = 0 To CostListBox.AFTList.Count - 1
-                Select Case LST_Objectives.AFTList(objIndex).Value
+            For objIndex = 0 To CostListBox.RENVEVIAList.Count - 1
+                Select Case LST_Objectives.RENVEVIAList(objIndex).Value
                     Case optobjCostTypeEnum.optobjCostTypeOperation
                         If CostListBox.GetItemChecked(objIndex) Then
                             If Me.OPT_EnergyCostSource_ThisInformation.Checked Then EnergyFixedCostRequired = True
@@ -1091,7 +1091,7 @@ Partial Friend Class AS_CostUC
 
         Dim CurMethod, CurMethodIndex As Integer
         If Not CMB_OptimizationMethod.SelectedIndex < 0 Then
-            CurMethod = CMB_OptimizationMethod.AFTListSelectedValue
+            CurMethod = CMB_OptimizationMethod.RENVEVIAListSelectedValue
         Else
             CurMethod = optctrlMethodUNCONST
         End If
@@ -1102,13 +1102,13 @@ Partial Friend Class AS_CostUC
                 ' Gradient methods are offered only for continuous or discrete sizing; otherwise
                 ' the list is left empty.
                 If OPT_Optimize_Continuous.Checked Or OPT_Optimize_Discrete.Checked Then
-                    .AFTListAdd(GetOptimizationMethodText(optctrlMethodDOTBox), optctrlMethodDOTBox)
-                    .AFTListAdd(GetOptimizationMethodText(optctrlMethodDOTCONJG), optctrlMethodDOTCONJG)
-                    .AFTListAdd(GetOptimizationMethodText(optctrlMethodDOTSECANT), optctrlMethodDOTSECANT)
-                    .AFTListAdd(GetOptimizationMethodText(optctrlMethodDOTNEWTON), optctrlMethodDOTNEWTON)
+                    .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodDOTBox), optctrlMethodDOTBox)
+                    .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodDOTCONJG), optctrlMethodDOTCONJG)
+                    .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodDOTSECANT), optctrlMethodDOTSECANT)
+                    .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodDOTNEWTON), optctrlMethodDOTNEWTON)
                 End If
                 .BindEnd()
-                CMB_OptimizationMethod.AFTListSetSelectedItem(GetOptimizationMethodText(optctrlMethodDOTCONJG))
+                CMB_OptimizationMethod.RENVEVIAListSetSelectedItem(GetOptimizationMethodText(optctrlMethodDOTCONJG))
 
 
             ElseIf OPT_Strategy_GeneticAlgorithm.Checked Then
@@ -1117,13 +1117,13 @@ Partial Friend Class AS_CostUC
                 If OPT_Optimize_Continuous.Checked Then
                 Else    'OPT_Optimize_Discrete
                     If OPT_Optimize_Discrete.Checked Then
-                        .AFTListAdd(GetOptimizationMethodText(optctrlMethodGABinary), optctrlMethodGABinary)
-                        .AFTListAdd(GetOptimizationMethodText(optctrlMethodGAInteger), optctrlMethodGAInteger)
-                        .AFTListAdd(GetOptimizationMethodText(optctrlMethodGANOOPTIMIZE), optctrlMethodGANOOPTIMIZE)
-                        .AFTListAdd(GetOptimizationMethodText(optctrlMethodGAPRUNE), optctrlMethodGAPRUNE)
-                        .AFTListAdd(GetOptimizationMethodText(optctrlMethodGASHUFFLE), optctrlMethodGASHUFFLE)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodGABinary), optctrlMethodGABinary)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodGAInteger), optctrlMethodGAInteger)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodGANOOPTIMIZE), optctrlMethodGANOOPTIMIZE)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodGAPRUNE), optctrlMethodGAPRUNE)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(optctrlMethodGASHUFFLE), optctrlMethodGASHUFFLE)
                         .BindEnd()
-                        CMB_OptimizationMethod.AFTListSetSelectedItem(GetOptimizationMethodText(optctrlMethodGAInteger))
+                        CMB_OptimizationMethod.RENVEVIAListSetSelectedItem(GetOptimizationMethodText(optctrlMethodGAInteger))
                     End If
                 End If
             End If
@@ -1131,10 +1131,10 @@ Partial Friend Class AS_CostUC
         CMB_OptimizationMethod.BindEnd()
         ' The previous method is restored only while a sizing type is chosen.
         If CurMethod >= 0 AndAlso (OPT_Optimize_Continuous.Checked Or OPT_Optimize_Discrete.Checked) Then
-            CurMethodIndex = CMB_OptimizationMethod.AFTListGetIndex(CurMethod)
+            CurMethodIndex = CMB_OptimizationMethod.RENVEVIAListGetIndex(CurMethod)
             If Not CurMethodIndex < 0 Then
                 With CMB_OptimizationMethod
-                    .AFTListSetSelectedItem(.AFTList(CMB_OptimizationMethod.AFTListGetIndex(CurMethod)).Name)
+                    .RENVEVIAListSetSelectedItem(.RENVEVIAList(CMB_OptimizationMethod.RENVEVIAListGetIndex(CurMethod)).Name)
                 End With
 
             End If
@@ -1206,7 +1206,7 @@ Partial Friend Class AS_CostUC
 
         Dim currOType As Integer
         If Not Me.CMB_ObjectiveType.SelectedIndex < 0 Then
-            currOType = Me.CMB_ObjectiveType.AFTListSelectedValue()
+            currOType = Me.CMB_ObjectiveType.RENVEVIAListSelectedValue()
         Else
             currOType = optobjCategoryEnum.optobjCatMonetary
         End If
@@ -1312,7 +1312,7 @@ Partial Friend Class AS_CostUC
 
         Dim currOType As Integer
         If Not Me.CMB_ObjectiveType.SelectedIndex < 0 Then
-            currOType = Me.CMB_ObjectiveType.AFTListSelectedValue()
+            currOType = Me.CMB_ObjectiveType.RENVEVIAListSelectedValue()
         Else
             currOType = optobjCategoryEnum.optobjCatMonetary
         End If
@@ -1416,7 +1416,7 @@ Partial Friend Class AS_CostUC
 
         Dim currOType As Integer
         If Not Me.CMB_ObjectiveType.SelectedIndex < 0 Then
-            currOType = Me.CMB_ObjectiveType.AFTListSelectedValue()
+            currOType = Me.CMB_ObjectiveType.RENVEVIAListSelectedValue()
         Else
             currOType = optobjCategoryEnum.optobjCatMonetary
         End If
@@ -1518,7 +1518,7 @@ Partial Friend Class AS_CostUC
         Dim currEnergyCostText As String = TXT_EnergyCost.Text.Trim
         Dim currOType As Integer
         If Not Me.CMB_ObjectiveType.SelectedIndex < 0 Then
-            currOType = Me.CMB_ObjectiveType.AFTListSelectedValue()
+            currOType = Me.CMB_ObjectiveType.RENVEVIAListSelectedValue()
         Else
             currOType = optobjCategoryEnum.optobjCatMonetary
         End If

@@ -85,7 +85,7 @@ Partial Class AS_EnvironmentalProperties_GasUC
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.mAllData = New System.Windows.Forms.ToolStripMenuItem
         Me.LBL_ReadOnly = New System.Windows.Forms.Label
-        Me.BTN_SameAsParent = New CodeBase.RENVEVIAButtonSplit
+        Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit
         Me._FRM_TabFolder_1.SuspendLayout()
         Me.FRM_Environment.SuspendLayout()
         Me.FRM_StandardConditions.SuspendLayout()
@@ -403,7 +403,7 @@ Partial Class AS_EnvironmentalProperties_GasUC
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(306, 372)
         Me.BTN_Help.Name = "BTN_Help"
@@ -465,7 +465,7 @@ Partial Class AS_EnvironmentalProperties_GasUC
         'BTN_SameAsParent
         '
         Me.BTN_SameAsParent.ContextMenuStrip = Me.cmData
-        Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SameAsParent.Location = New System.Drawing.Point(27, 370)
         Me.BTN_SameAsParent.Name = "BTN_SameAsParent"
@@ -507,5 +507,5 @@ Partial Class AS_EnvironmentalProperties_GasUC
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mAllData As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
-    Friend WithEvents BTN_SameAsParent As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As CodeBase.AFTButtonSplit
 End Class

@@ -5,8 +5,8 @@ Partial Class AS_Fluid_GasUC
     Public WithEvents FRM_Transition As System.Windows.Forms.GroupBox
     Public WithEvents LBL_AtmosphericPressure As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_SystemData As AFTTabPage
-    Public WithEvents SSTab As AFTTab
+    Public WithEvents SSTab_SystemData As RENVEVIATabPage
+    Public WithEvents SSTab As RENVEVIATab
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_EditFluids As System.Windows.Forms.Button
     Public WithEvents IML_Icons As System.Windows.Forms.ImageList

@@ -21,7 +21,6 @@ Partial Class AS_Fluid_GasUC
     End Sub
 #End Region
 
-    Dim lvwColumnSorter As CommonSort.ListViewColumnSorter = New CommonSort.ListViewColumnSorter()
     Dim FluidData As AnalysisSetup.FluidPropertiesData
 
     Friend Sub New(FluidDataIn As AnalysisSetup.FluidPropertiesData)
@@ -139,8 +138,8 @@ Partial Class AS_Fluid_GasUC
                     End If
                     SaveStandardFluid(.ProjectFluid(1))
 
-                    .StateModel = CMB_EquationOfState.AFTListSelectedValue()
-                    .EnthalpyModel = CMB_EnthalpyModel.AFTListSelectedValue()
+                    .StateModel = CMB_EquationOfState.RENVEVIAListSelectedValue()
+                    .EnthalpyModel = CMB_EnthalpyModel.RENVEVIAListSelectedValue()
                     .CompressibilityFactorUser = 0
                     ' A constant-Z model is kept only with a factor above zero. A zero or negative
                     ' entry falls back to RedlichKwong, and the factor that was read is left in

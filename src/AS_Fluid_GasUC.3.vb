@@ -373,7 +373,7 @@ Partial Friend Class AS_Fluid_GasUC
                         NewFluids(Counter).ParseData(ReadString, False, False)
                         ' Only entries with at least one fluid in the mixture are offered. Plain
                         ' fluids in the file are parsed but never shown.
-                        If NewFluids(Counter).CPNumFluidsInMixture > 0 Then .LST_LoadMixures.AFTListAdd(NewFluids(Counter).FluidName, Counter)
+                        If NewFluids(Counter).CPNumFluidsInMixture > 0 Then .LST_LoadMixures.RENVEVIAListAdd(NewFluids(Counter).FluidName, Counter)
                     End If
                 Next Counter
                 .LST_LoadMixures.BindEnd()

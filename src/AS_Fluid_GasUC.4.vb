@@ -164,7 +164,7 @@ Partial Friend Class AS_Fluid_GasUC
                 If JctCount Then
                     ' With the Standard database, the project fluid is applied to all junctions
                     ' without asking.
-                    If OPT_Database_RENVEVIAStandard.Checked Then
+                    If OPT_Database_AFTStandard.Checked Then
                         Response = Windows.Forms.DialogResult.Yes
                     Else
                         ' The default cursor is shown for the prompt, then the wait cursor is set
@@ -307,7 +307,7 @@ Partial Friend Class AS_Fluid_GasUC
                 Call Print(iFile, sOutBuf)
             Next
             FileClose(iFile)
-        ElseIf OPT_Database_RENVEVIAStandard.Checked Then
+        ElseIf OPT_Database_AFTStandard.Checked Then
             Call FileOpen(iFile, "aftfluids.txt", OpenMode.Output)
             For Each Item As ListViewItem In LVW_AvailableFluids.Items
                 Dim index As String
@@ -374,7 +374,7 @@ Partial Friend Class AS_Fluid_GasUC
 
         LoadFlag = True
 
-        OPT_Database_RENVEVIAStandard.Text = RENVEVIAAppName & " Standard"
+        OPT_Database_AFTStandard.Text = AFTAppName & " Standard"
 
         ' The snapshot is taken before any control is set from SystemData.
         SaveSystemData.CopyMeFrom(SystemData, AnalysisSetup.Section.ALL_SECTIONS_IN_GROUP, True)
@@ -383,15 +383,15 @@ Partial Friend Class AS_Fluid_GasUC
             Select Case .DatabaseSource
                 Case ComponentData.FluidDatabase.RENVEVIAStandard
                     If .NumberOfProjectFluids = 0 Then
-                        OPT_Database_RENVEVIAStandard.Checked = True
+                        OPT_Database_AFTStandard.Checked = True
                     Else
                         ' A custom fluid index of 0 is treated as Standard. Otherwise the custom
                         ' fluid's DBSourceNum decides between Standard and the user library.
                         If DBCustom_Mod.GetCustomFluidIndex(.ProjectFluid(1).FluidName) = 0 Then
-                            OPT_Database_RENVEVIAStandard.Checked = True
+                            OPT_Database_AFTStandard.Checked = True
                         Else
                             If CustomFluidObj(DBCustom_Mod.GetCustomFluidIndex(.ProjectFluid(1).FluidName)).DBSourceNum = ComponentData.CustomFluidDBFile.RENVEVIAStandard Then
-                                OPT_Database_RENVEVIAStandard.Checked = True
+                                OPT_Database_AFTStandard.Checked = True
                             Else
                                 OPT_Database_UserLib.Checked = True
                             End If

@@ -184,7 +184,7 @@ Partial Friend Class AS_Fluid_GasUC
 	End Sub
 
 	Private Sub LVW_AvailableFluids_ClickEvent(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles LVW_AvailableFluids.Click, LVW_AvailableFluids.SelectedIndexChanged, LVW_AvailableFluids.ItemSelectionChanged
-		If OPT_Database_Chempak.Checked = False And OPT_Database_RefProp.Checked = False And OPT_Database_RENVEVIAStandard.Checked = False And OPT_Database_UserLib.Checked = False Then Exit Sub
+		If OPT_Database_Chempak.Checked = False And OPT_Database_RefProp.Checked = False And OPT_Database_AFTStandard.Checked = False And OPT_Database_UserLib.Checked = False Then Exit Sub
 		Dim Enabled As Boolean = False
 		If OPT_Database_Chempak.Checked Then
 			If ChempakStatus = 1 Then
@@ -199,7 +199,7 @@ Partial Friend Class AS_Fluid_GasUC
 			Else
 				Enabled = False
 			End If
-		ElseIf OPT_Database_RENVEVIAStandard.Checked Or OPT_Database_UserLib.Checked Then
+		ElseIf OPT_Database_AFTStandard.Checked Or OPT_Database_UserLib.Checked Then
 			Enabled = True
 		End If
 		BTN_Add.Enabled = Enabled
@@ -212,7 +212,7 @@ Partial Friend Class AS_Fluid_GasUC
 			BTN_LoadFromFile.Enabled = False
 		End If
 
-		If OPT_Database_RENVEVIAStandard.Checked Or OPT_Database_UserLib.Checked Then
+		If OPT_Database_AFTStandard.Checked Or OPT_Database_UserLib.Checked Then
 			'RENVEVIA and user lib fluids cannot be mixtures
 			BTN_CreateMixture.Visible = False
 		Else
@@ -300,7 +300,7 @@ Partial Friend Class AS_Fluid_GasUC
 			End If
 		End If
 
-		If OPT_Database_RENVEVIAStandard.Checked Then
+		If OPT_Database_AFTStandard.Checked Then
 			BTN_AddToDatabase.Enabled = True
 		Else
 			BTN_AddToDatabase.Enabled = False
@@ -403,7 +403,7 @@ Partial Friend Class AS_Fluid_GasUC
 	''' </summary>
 	Private Sub SetupMixtureForm(ByVal frm As CreateMixture_Form)
 		Dim CreateMixDBID As Integer
-		If OPT_Database_RENVEVIAStandard.Checked Then
+		If OPT_Database_AFTStandard.Checked Then
 			CreateMixDBID = 1
 		ElseIf OPT_Database_ASME.Checked Then
 			CreateMixDBID = 4
@@ -456,7 +456,7 @@ Partial Friend Class AS_Fluid_GasUC
 		End With
 
 		' In RENVEVIA mode the project has one fluid slot, so it is reset to "None".
-		If OPT_Database_RENVEVIAStandard.Checked Then
+		If OPT_Database_AFTStandard.Checked Then
 			SystemData.NumberOfProjectFluids = 0
 			SystemData.ProjectFluid(1).FluidName = "None"
 		End If
@@ -602,7 +602,7 @@ Partial Friend Class AS_Fluid_GasUC
 		Dim FluidFound As Boolean
 
 		' Aliases are not kept for RENVEVIA fluids.
-		If OPT_Database_RENVEVIAStandard.Checked Then Exit Sub
+		If OPT_Database_AFTStandard.Checked Then Exit Sub
 
 		FluidName = RemoveEndParentheticalString(FullFluidName)
 

@@ -18,7 +18,6 @@ Partial Class AS_Fluid_GasUC
     Public WithEvents TXT_Alias As System.Windows.Forms.TextBox
     Public WithEvents BTN_Search As System.Windows.Forms.Button
     Public WithEvents OPT_Database_Chempak As System.Windows.Forms.RadioButton
-    Public WithEvents OPT_Database_RENVEVIAStandard As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Database_ASME As System.Windows.Forms.RadioButton
     Public WithEvents BTN_CreateMixture As System.Windows.Forms.Button
     Public WithEvents BTN_Add As System.Windows.Forms.Button

@@ -47,7 +47,7 @@ Partial Friend Class AS_Fluid_GasUC
     Friend WithEvents mSystemData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mAllData As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BTN_SameAsParent As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As CodeBase.AFTButtonSplit
     Friend WithEvents FRM_Accuracy As System.Windows.Forms.GroupBox
     Friend WithEvents CHK_FluidAccuracySettings As System.Windows.Forms.CheckBox
     Friend WithEvents OPT_Database_UserLib As System.Windows.Forms.RadioButton

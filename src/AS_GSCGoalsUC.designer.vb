@@ -36,7 +36,7 @@ Partial Class AS_GSCGoalsUC
         Me.Label1 = New System.Windows.Forms.Label()
         Me.LBL_Errors = New System.Windows.Forms.Label()
         Me.PNL_Errors = New System.Windows.Forms.Panel()
-        Me.BTN_SameAsParent = New RENVEVIAButtonSplit()
+        Me.BTN_SameAsParent = New AFTButtonSplit()
         Me.TAB_Variables = New RENVEVIATabPage()
         Me.TAB_Goals = New RENVEVIATabPage()
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
@@ -129,7 +129,7 @@ Partial Class AS_GSCGoalsUC
         '
         'PIC_Undefined
         '
-        Me.PIC_Undefined.Image = My.Resources.Resources.renvevia16_AnalysisSetup_Undefined
+        Me.PIC_Undefined.Image = My.Resources.Resources.aft16_AnalysisSetup_Undefined
         Me.PIC_Undefined.Location = New System.Drawing.Point(1, 4)
         Me.PIC_Undefined.Name = "PIC_Undefined"
         Me.PIC_Undefined.Size = New System.Drawing.Size(16, 16)
@@ -144,7 +144,7 @@ Partial Class AS_GSCGoalsUC
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(660, 475)
         Me.BTN_Help.Name = "BTN_Help"
@@ -337,14 +337,14 @@ Partial Class AS_GSCGoalsUC
         '
         'mVariables
         '
-        Me.mVariables.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mVariables.Image = My.Resources.Resources.aft16_Paste
         Me.mVariables.Name = "mVariables"
         Me.mVariables.Size = New System.Drawing.Size(176, 26)
         Me.mVariables.Text = "Variables"
         '
         'mGoals
         '
-        Me.mGoals.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mGoals.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mGoals.Name = "mGoals"
         Me.mGoals.Size = New System.Drawing.Size(176, 26)
         Me.mGoals.Text = "Goals"
@@ -357,7 +357,7 @@ Partial Class AS_GSCGoalsUC
         '
         'mAllParameters
         '
-        Me.mAllParameters.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mAllParameters.Image = My.Resources.Resources.aft16_Copy
         Me.mAllParameters.Name = "mAllParameters"
         Me.mAllParameters.Size = New System.Drawing.Size(176, 26)
         Me.mAllParameters.Text = "All Parameters"
@@ -427,7 +427,7 @@ Partial Class AS_GSCGoalsUC
         '
         Me.BTN_SameAsParent.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.BTN_SameAsParent.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SameAsParent.Location = New System.Drawing.Point(660, 446)
         Me.BTN_SameAsParent.Name = "BTN_SameAsParent"

@@ -60,7 +60,7 @@ Partial Friend Class AS_GSCGoalsUC
     Friend WithEvents mNumericalControl As ToolStripMenuItem
     Friend WithEvents mAllParameters As ToolStripMenuItem
     Friend WithEvents CMB_GoalEditor As Windows.Forms.ComboBox
-    Friend WithEvents BTN_SameAsParent As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As CodeBase.AFTButtonSplit
     Friend WithEvents PictureBox1 As Windows.Forms.PictureBox
     Friend WithEvents PNL_NoPipesJcts As Windows.Forms.Panel
     Friend WithEvents Label1 As Windows.Forms.Label

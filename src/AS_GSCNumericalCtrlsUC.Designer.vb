@@ -133,7 +133,7 @@ Partial Class AS_GSCNumericalCtrlsUC
         Me.LBL_RelativeFiniteDifference = New System.Windows.Forms.Label()
         Me.LBL_NumericalInfo = New System.Windows.Forms.Label()
         Me.LBL_Description = New System.Windows.Forms.Label()
-        Me.BTN_SameAsParent = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit()
         Me.mEditGrid.SuspendLayout()
         Me.TAB_NumericalControl.SuspendLayout()
         Me.FRM_SearchMethod.SuspendLayout()
@@ -151,7 +151,7 @@ Partial Class AS_GSCNumericalCtrlsUC
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(15, 465)
         Me.BTN_Help.Name = "BTN_Help"
@@ -195,14 +195,14 @@ Partial Class AS_GSCNumericalCtrlsUC
         '
         'mVariables
         '
-        Me.mVariables.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mVariables.Image = My.Resources.Resources.aft16_Paste
         Me.mVariables.Name = "mVariables"
         Me.mVariables.Size = New System.Drawing.Size(172, 22)
         Me.mVariables.Text = "Variables"
         '
         'mGoals
         '
-        Me.mGoals.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mGoals.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mGoals.Name = "mGoals"
         Me.mGoals.Size = New System.Drawing.Size(172, 22)
         Me.mGoals.Text = "Goals"
@@ -215,7 +215,7 @@ Partial Class AS_GSCNumericalCtrlsUC
         '
         'mAllParameters
         '
-        Me.mAllParameters.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mAllParameters.Image = My.Resources.Resources.aft16_Copy
         Me.mAllParameters.Name = "mAllParameters"
         Me.mAllParameters.Size = New System.Drawing.Size(172, 22)
         Me.mAllParameters.Text = "All Parameters"
@@ -912,7 +912,7 @@ Partial Class AS_GSCNumericalCtrlsUC
         'BTN_SameAsParent
         '
         Me.BTN_SameAsParent.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SameAsParent.Location = New System.Drawing.Point(15, 436)
         Me.BTN_SameAsParent.Name = "BTN_SameAsParent"
@@ -983,7 +983,7 @@ Partial Class AS_GSCNumericalCtrlsUC
     Public WithEvents TXT_BetaInitial As System.Windows.Forms.TextBox
     Friend WithEvents OPT_BetaUser As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_BetaAuto As System.Windows.Forms.RadioButton
-    Friend WithEvents BTN_SameAsParent As RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As AFTButtonSplit
 #End Region
 
 End Class

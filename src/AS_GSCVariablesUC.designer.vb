@@ -38,10 +38,10 @@ Partial Class AS_GSCVariablesUC
 	Public WithEvents LBL_VariableInfo As System.Windows.Forms.Label
 	Public WithEvents LBL_Variables As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Variables As AFTTabPage
-    Public WithEvents TAB_Goals As AFTTabPage
-    Public WithEvents TAB_TransientTables As AFTTabPage
-    Public WithEvents TAB_NumericalControl As AFTTabPage
+    Public WithEvents TAB_Variables As RENVEVIATabPage
+    Public WithEvents TAB_Goals As RENVEVIATabPage
+    Public WithEvents TAB_TransientTables As RENVEVIATabPage
+    Public WithEvents TAB_NumericalControl As RENVEVIATabPage
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
@@ -78,11 +78,11 @@ Partial Class AS_GSCVariablesUC
         Me.PNL_Errors = New System.Windows.Forms.Panel()
         Me.LBL_Errors = New System.Windows.Forms.Label()
         Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit()
-        Me.TAB_Variables = New CodeBase.AFTTabPage()
+        Me.TAB_Variables = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
-        Me.TAB_Goals = New CodeBase.AFTTabPage()
-        Me.TAB_TransientTables = New CodeBase.AFTTabPage()
-        Me.TAB_NumericalControl = New CodeBase.AFTTabPage()
+        Me.TAB_Goals = New CodeBase.RENVEVIATabPage()
+        Me.TAB_TransientTables = New CodeBase.RENVEVIATabPage()
+        Me.TAB_NumericalControl = New CodeBase.RENVEVIATabPage()
         CType(Me.PIC_Undefined, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.GRD_Variables, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.mEditGrid.SuspendLayout()

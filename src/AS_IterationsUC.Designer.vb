@@ -20,9 +20,9 @@ Partial Class AS_IterationsUC
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents BTN_SetAsDefault As System.Windows.Forms.Button
 	Public WithEvents BTN_UserDefault As System.Windows.Forms.Button
-	Public WithEvents SSTab_SolutionMethod As AFTTabPage
+	Public WithEvents SSTab_SolutionMethod As RENVEVIATabPage
 	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-	Public WithEvents SSTab_Tolerance As AFTTabPage
+	Public WithEvents SSTab_Tolerance As RENVEVIATabPage
 	Public WithEvents TXT_AutoDetect As System.Windows.Forms.TextBox
 	Public WithEvents TXT_MaxIterations As System.Windows.Forms.TextBox
 	Public WithEvents TXT_LocalIterations As System.Windows.Forms.TextBox
@@ -31,11 +31,11 @@ Partial Class AS_IterationsUC
 	Public WithEvents LBL_LocalIterations As System.Windows.Forms.Label
 	Public WithEvents FRM_MaxIterations As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_LocalIterationTolerance As System.Windows.Forms.TextBox
-	Public WithEvents CMB_LocalIteration As AFTComboBox
+	Public WithEvents CMB_LocalIteration As RENVEVIAComboBox
 	Public WithEvents LBL_LocalIterationTolerance As System.Windows.Forms.Label
 	Public WithEvents LBL_LocalIteration As System.Windows.Forms.Label
 	Public WithEvents FRM_LocalIteration As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_MatrixMethod As AFTComboBox
+	Public WithEvents CMB_MatrixMethod As RENVEVIAComboBox
 	Public WithEvents FRM_MatrixMethod As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_KeepHistory As System.Windows.Forms.CheckBox
 	Public WithEvents TXT_ResistanceRelaxation As System.Windows.Forms.TextBox
@@ -51,8 +51,8 @@ Partial Class AS_IterationsUC
 	Public WithEvents CHK_NoEnergyBalance As System.Windows.Forms.CheckBox
 	Public WithEvents CHK_NoFlowBalance As System.Windows.Forms.CheckBox
 	Public WithEvents FRM_Disable As System.Windows.Forms.GroupBox
-    Public WithEvents SSTab_General As AFTTabPage
-    Public WithEvents SSTab_OptimizationSpecific As AFTTabPage
+    Public WithEvents SSTab_General As RENVEVIATabPage
+    Public WithEvents SSTab_OptimizationSpecific As RENVEVIATabPage
     Public WithEvents BTN_Help As Button
     Public WithEvents BTN_AppDefaults As Button
     Friend WithEvents cmData As ContextMenuStrip
@@ -61,7 +61,7 @@ Partial Class AS_IterationsUC
     Friend WithEvents mMaximumIterationData As ToolStripMenuItem
     Friend WithEvents mTemperatureLimitData As ToolStripMenuItem
     Friend WithEvents mAllData As ToolStripMenuItem
-    Friend WithEvents SSTab_SpecialControls As AFTTabPage
+    Friend WithEvents SSTab_SpecialControls As RENVEVIATabPage
     Friend WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents mSolutionMethodData As ToolStripMenuItem
@@ -74,10 +74,10 @@ Partial Class AS_IterationsUC
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
 		Me.BTN_SetAsDefault = New System.Windows.Forms.Button
 		Me.BTN_UserDefault = New System.Windows.Forms.Button
-        Me.SSTab_SolutionMethod = New AFTTabPage
-        Me.SSTab_Tolerance = New AFTTabPage
+        Me.SSTab_SolutionMethod = New RENVEVIATabPage
+        Me.SSTab_Tolerance = New RENVEVIATabPage
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
-        Me.SSTab_General = New AFTTabPage
+        Me.SSTab_General = New RENVEVIATabPage
         Me.FRM_MaxIterations = New System.Windows.Forms.GroupBox
         Me.TXT_AutoDetect = New System.Windows.Forms.TextBox
         Me.TXT_MaxIterations = New System.Windows.Forms.TextBox
@@ -87,11 +87,11 @@ Partial Class AS_IterationsUC
         Me.LBL_LocalIterations = New System.Windows.Forms.Label
         Me.FRM_LocalIteration = New System.Windows.Forms.GroupBox
         Me.TXT_LocalIterationTolerance = New System.Windows.Forms.TextBox
-        Me.CMB_LocalIteration = New AFTComboBox
+        Me.CMB_LocalIteration = New RENVEVIAComboBox
         Me.LBL_LocalIterationTolerance = New System.Windows.Forms.Label
         Me.LBL_LocalIteration = New System.Windows.Forms.Label
         Me.FRM_MatrixMethod = New System.Windows.Forms.GroupBox
-        Me.CMB_MatrixMethod = New AFTComboBox
+        Me.CMB_MatrixMethod = New RENVEVIAComboBox
         Me.CHK_KeepHistory = New System.Windows.Forms.CheckBox
         Me.FRM_Relax = New System.Windows.Forms.GroupBox
         Me.TXT_ResistanceRelaxation = New System.Windows.Forms.TextBox
@@ -106,8 +106,8 @@ Partial Class AS_IterationsUC
         Me.FRM_Disable = New System.Windows.Forms.GroupBox
         Me.CHK_NoEnergyBalance = New System.Windows.Forms.CheckBox
         Me.CHK_NoFlowBalance = New System.Windows.Forms.CheckBox
-        Me.SSTab_OptimizationSpecific = New AFTTabPage
-        Me.SSTab_SpecialControls = New AFTTabPage
+        Me.SSTab_OptimizationSpecific = New RENVEVIATabPage
+        Me.SSTab_SpecialControls = New RENVEVIATabPage
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.BTN_AppDefaults = New System.Windows.Forms.Button

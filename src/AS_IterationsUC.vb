@@ -294,12 +294,12 @@ Friend Class AS_IterationsUC
             ' are added with their number as value and always looked up through AFTListGetIndex,
             ' never by raw index.
             For i As Integer = 0 To 2
-                .AFTListAdd(GetMatrixMethodText(i), i)
+                .RENVEVIAListAdd(GetMatrixMethodText(i), i)
             Next i
             .BindEnd()
             ' Method value 0 is selected first. Load_SolutionData replaces it only when the stored
             ' method is 0 or more.
-            .SelectedIndex = CMB_MatrixMethod.AFTListGetIndex(0)
+            .SelectedIndex = CMB_MatrixMethod.RENVEVIAListGetIndex(0)
         End With
 
         ' fill combo box with number of local iteration numbers
@@ -397,7 +397,7 @@ Friend Class AS_IterationsUC
 
             ' integration matrix method
             If .MatrixMethod >= 0 Then
-                CMB_MatrixMethod.SelectedIndex = CMB_MatrixMethod.AFTListGetIndex(.MatrixMethod)
+                CMB_MatrixMethod.SelectedIndex = CMB_MatrixMethod.RENVEVIAListGetIndex(.MatrixMethod)
             End If
 
             ' AutoDetect
@@ -575,7 +575,7 @@ Friend Class AS_IterationsUC
             .KeepHistory = CHK_KeepHistory.CheckState
 
             ' integration matrix method
-            .MatrixMethod = CMB_MatrixMethod.AFTListSelectedValue()
+            .MatrixMethod = CMB_MatrixMethod.RENVEVIAListSelectedValue()
 
             ' auto detect
             If Not String.IsNullOrEmpty(TXT_AutoDetect.Text) Then

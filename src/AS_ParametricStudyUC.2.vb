@@ -79,7 +79,7 @@ Partial Friend Class AS_ParametricStudyUC
         CType(TREE_Variables.StateImageList, ImageCollection).AddImage(My.Resources.independent_variable)
         CType(TREE_Variables.StateImageList, ImageCollection).AddImage(My.Resources.dependent_variable)
         CType(TREE_Variables.StateImageList, ImageCollection).AddImage(My.Resources.independent_linked_variable)
-        CType(TREE_Variables.SelectImageList, ImageCollection).AddImage(My.Resources.renvevia16_AnalysisSetup_Undefined)
+        CType(TREE_Variables.SelectImageList, ImageCollection).AddImage(My.Resources.aft16_AnalysisSetup_Undefined)
 
         ' The hierarchy comes from the flat list through ID and ParentID. Rows whose ParentID
         ' equals RootValue become top-level nodes.

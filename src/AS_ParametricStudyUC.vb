@@ -13,8 +13,6 @@ Partial Friend Class AS_ParametricStudyUC
 
 #Region " Initialization "
 
-    Friend Property SolutionUtilitiesData As AnalysisSetup.SolutionUtilitiesData
-
     Friend Sub New(ByVal solutionUtilitiesDataIn As AnalysisSetup.SolutionUtilitiesData)
 
         ' This call is required by the Windows Form Designer.
@@ -65,14 +63,14 @@ Partial Friend Class AS_ParametricStudyUC
     Private Sub CreateFlyoutTips()
 
         For Each ctrl As Control In Me.Controls
-            If TypeOf ctrl Is RENVEVIATooltipFlyout Then
+            If TypeOf ctrl Is AFTTooltipFlyout Then
                 Me.Controls.Remove(ctrl)
             End If
         Next
 
-        Dim tipData As RENVEVIATipData
+        Dim tipData As AFTTipData
 
-        tipData = New RENVEVIATipData
+        tipData = New AFTTipData
         tipData.Title = "Parametric Study"
         Dim shortStr As New System.Text.StringBuilder
         shortStr.Append("A Parametric Study allows you to visualize the behavior ")
@@ -81,9 +79,9 @@ Partial Friend Class AS_ParametricStudyUC
         shortStr.Append("parameters can be considered.</br></br>")
         shortStr.Append("Results are shown in an external viewing tool.")
         tipData.ShortDescription = shortStr.ToString
-        RENVEVIATooltipFlyout.CreateFlyoutTip(PIC_GeneralHelp, Me, tipData, Nothing, BeakPanelBeakLocation.Left, 1.0, 250)
+        AFTTooltipFlyout.CreateFlyoutTip(PIC_GeneralHelp, Me, tipData, Nothing, BeakPanelBeakLocation.Left, 1.0, 250)
 
-        tipData = New RENVEVIATipData
+        tipData = New AFTTipData
         tipData.Title = "Managing Parameters"
         shortStr = New System.Text.StringBuilder
         shortStr.Append("Click <image=#independent_variable> <b>Add Independent</b> to create a parameter to vary.</br></br>")
@@ -92,7 +90,7 @@ Partial Friend Class AS_ParametricStudyUC
         shortStr.Append("Add output values to be recorded with a <image=#dependent_variable> <b>Dependent</b>. Only these values will be available for analysis, ")
         shortStr.Append("regular output is not available.")
         tipData.ShortDescription = shortStr.ToString
-        Dim expand As New RENVEVIATipData.RENVEVIATipExpandData
+        Dim expand As New AFTTipData.AFTTipExpandData
         expand.Hint = "<image=#independent_linked_variable> Linked Group Example"
         shortStr = New System.Text.StringBuilder
         shortStr.Append("Consider investigating the position of a junction along a pipeline.</br></br>")
@@ -107,16 +105,16 @@ Partial Friend Class AS_ParametricStudyUC
         shortStr.Append("All linked independents therefore require the same count of permutations.</br></br>")
         expand.Description = shortStr.ToString
         tipData.Expands.Add(expand)
-        RENVEVIATooltipFlyout.CreateFlyoutTip(PIC_ToolbarHelp, Me, tipData, Nothing, BeakPanelBeakLocation.Left, 1.0, 350)
+        AFTTooltipFlyout.CreateFlyoutTip(PIC_ToolbarHelp, Me, tipData, Nothing, BeakPanelBeakLocation.Left, 1.0, 350)
 
-        tipData = New RENVEVIATipData
+        tipData = New AFTTipData
         tipData.Title = "Taking care with Parametric Studies"
         shortStr = New System.Text.StringBuilder
         shortStr.Append("Independent parameters direct the Parametric Study to make direct modifications to underlying values. <b>Care is required to avoid unintended behaviors</b>.</br></br>")
         shortStr.Append("Changing a value directly means you are able to change values that <color=red>would not normally be accessible</color> in the object's state. Expand the section <i>Modifiying inaccessble values</i> below for an example.</br></br>")
         shortStr.Append("It is also possible to force <color=red>invalid inputs</color> onto objects. Expand the section <i>Invalid data</i> below for an example.")
         tipData.ShortDescription = shortStr.ToString
-        expand = New RENVEVIATipData.RENVEVIATipExpandData
+        expand = New AFTTipData.AFTTipExpandData
         expand.Hint = "Modifying inaccessible values"
         shortStr = New System.Text.StringBuilder
         shortStr.Append("It is possible to modify values that are not exposed through normal interfaces.</br></br>")
@@ -128,8 +126,8 @@ Partial Friend Class AS_ParametricStudyUC
         shortStr.Append("<b><color=red>It is important that you verify you are changing the intended variables. Test a run with a few points before running a large study.</color></b>")
         expand.Description = shortStr.ToString
         tipData.Expands.Add(expand)
-        Dim expand2 As RENVEVIATipData.RENVEVIATipExpandData
-        expand2 = New RENVEVIATipData.RENVEVIATipExpandData
+        Dim expand2 As AFTTipData.AFTTipExpandData
+        expand2 = New AFTTipData.AFTTipExpandData
         expand2.Hint = "Invalid data"
         shortStr = New System.Text.StringBuilder
         shortStr.Append("In some instances, it is possible to bypass normal data integrity checks with the Parametric Study.</br></br>")
@@ -147,7 +145,7 @@ Partial Friend Class AS_ParametricStudyUC
         cautionControls.Add(PIC_GeneralCaution)
         cautionControls.Add(PIC_GeneralCautionHelp)
         cautionControls.Add(LBL_GeneralCaution)
-        RENVEVIATooltipFlyout.CreateFlyoutTip(PNL_GeneralCaution, Me, tipData, cautionControls, BeakPanelBeakLocation.Left, 1.0, 500)
+        AFTTooltipFlyout.CreateFlyoutTip(PNL_GeneralCaution, Me, tipData, cautionControls, BeakPanelBeakLocation.Left, 1.0, 500)
 
     End Sub
 

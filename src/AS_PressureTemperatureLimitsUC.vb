@@ -83,9 +83,9 @@ Public Class AS_PressureTemperatureLimitsUC
         BTN_AppDefaults.Text = AFTAppName & " Defaults"
 
         'Initializing unit name variables
-        CurrentTempUnits = CMB_TemperatureLimitUnits.AFTListSelectedNameDisplayText
+        CurrentTempUnits = CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameDisplayText
 
-        CurrentPresUnits = CMB_PressureLimitUnits.AFTListSelectedNameDisplayText
+        CurrentPresUnits = CMB_PressureLimitUnits.RENVEVIAListSelectedNameDisplayText
 
         'Hide the temperature frame if heat transfer is not being modeled
         If Not Output_Mod.IsHeatTransferModeled() Then
@@ -125,27 +125,27 @@ Public Class AS_PressureTemperatureLimitsUC
                     If .MaxTemperatureLimit > -10000 Then
                         TXT_MaximumTemperatureLimit.Text = CommonStrings.ToSTR(.MaxTemperatureLimit)
                     Else
-                        TXT_MaximumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.AFTListSelectedNameText))
+                        TXT_MaximumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText))
                     End If
 
                     If .MinTemperatureLimit > -10000 Then
                         TXT_MinimumTemperatureLimit.Text = CommonStrings.ToSTR(.MinTemperatureLimit)
                     Else
-                        TXT_MinimumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.AFTListSelectedNameText))
+                        TXT_MinimumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText))
                     End If
 
 
                 Else
-                    TXT_MaximumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(.MaxTemperatureLimit, .MaxMinTemperatureLimitUnits, CMB_TemperatureLimitUnits.AFTListSelectedNameText))
-                    TXT_MinimumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(.MinTemperatureLimit, .MaxMinTemperatureLimitUnits, CMB_TemperatureLimitUnits.AFTListSelectedNameText))
+                    TXT_MaximumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(.MaxTemperatureLimit, .MaxMinTemperatureLimitUnits, CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText))
+                    TXT_MinimumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(.MinTemperatureLimit, .MaxMinTemperatureLimitUnits, CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText))
                 End If
             Else
-                TXT_MaximumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.AFTListSelectedNameText))
-                TXT_MinimumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.AFTListSelectedNameText))
+                TXT_MaximumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText))
+                TXT_MinimumTemperatureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText))
             End If
 
             ' This must be the same unit name that the change handlers pass to ConvertTemperature.
-            CurrentTempUnits = CMB_TemperatureLimitUnits.AFTListSelectedNameText
+            CurrentTempUnits = CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText
 
             ' When the pressure frame is disabled, the pressure boxes keep their text and
             ' CurrentPresUnits keeps the value set in the constructor.
@@ -164,24 +164,24 @@ Public Class AS_PressureTemperatureLimitsUC
                         If .MaxPressureLimit > -10000 Then
                             TXT_MaximumPressureLimit.Text = CommonStrings.ToSTR(.MaxPressureLimit)
                         Else
-                            TXT_MaximumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.AFTListSelectedNameText))
+                            TXT_MaximumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText))
                         End If
                         If .MinPressureLimit > -10000 Then
                             TXT_MinimumPressureLimit.Text = CommonStrings.ToSTR(.MinPressureLimit)
                         Else
-                            TXT_MinimumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.AFTListSelectedNameText))
+                            TXT_MinimumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText))
                         End If
                     Else
                         'Loading pressure limits in selected pressure limit units
-                        TXT_MaximumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(.MaxPressureLimit, .MaxMinPressureLimitUnits, CMB_PressureLimitUnits.AFTListSelectedNameText))
-                        TXT_MinimumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(.MinPressureLimit, .MaxMinPressureLimitUnits, CMB_PressureLimitUnits.AFTListSelectedNameText))
+                        TXT_MaximumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(.MaxPressureLimit, .MaxMinPressureLimitUnits, CMB_PressureLimitUnits.RENVEVIAListSelectedNameText))
+                        TXT_MinimumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(.MinPressureLimit, .MaxMinPressureLimitUnits, CMB_PressureLimitUnits.RENVEVIAListSelectedNameText))
                     End If
                 Else
-                    TXT_MaximumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.AFTListSelectedNameText))
-                    TXT_MinimumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.AFTListSelectedNameText))
+                    TXT_MaximumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText))
+                    TXT_MinimumPressureLimit.Text = CommonStrings.ToSTR(Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText))
                 End If
 
-                CurrentPresUnits = CMB_PressureLimitUnits.AFTListSelectedNameText
+                CurrentPresUnits = CMB_PressureLimitUnits.RENVEVIAListSelectedNameText
             End If
         End With
     End Sub
@@ -331,17 +331,17 @@ Public Class AS_PressureTemperatureLimitsUC
             ' repeated unit switches do not pile up rounding. If the shown text does not parse
             ' back to exactly this value, the user-value path below is taken.
             If Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CurrentTempUnits) = CommonNumbers.CSingle(TXT_MaximumTemperatureLimit.Text) Then
-                TXT_MaximumTemperatureLimit.Text = Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.AFTListSelectedNameText).ToString("G8")
+                TXT_MaximumTemperatureLimit.Text = Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText).ToString("G8")
             Else
-                TXT_MaximumTemperatureLimit.Text = (Units_Mod.ConvertTemperature(CommonNumbers.CSingle(TXT_MaximumTemperatureLimit.Text), CurrentTempUnits, CMB_TemperatureLimitUnits.AFTListSelectedNameText).ToString("G7"))
+                TXT_MaximumTemperatureLimit.Text = (Units_Mod.ConvertTemperature(CommonNumbers.CSingle(TXT_MaximumTemperatureLimit.Text), CurrentTempUnits, CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText).ToString("G7"))
             End If
 
             If Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CurrentTempUnits) = CommonNumbers.CSingle(TXT_MinimumTemperatureLimit.Text) Then
                 Dim ToTempmin As Single
-                ToTempmin = Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.AFTListSelectedNameText)
+                ToTempmin = Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText)
                 ' The fixed text is needed because CDbl(0.00001!) is 9.99999974737875E-06. Rounded
                 ' to 13 places that gives 9.9999997E-06, not 1E-05.
-                If ToTempmin = DefaultTempMin And CMB_TemperatureLimitUnits.AFTListSelectedNameText = "deg. R" Then
+                If ToTempmin = DefaultTempMin And CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText = "deg. R" Then
                     TXT_MinimumTemperatureLimit.Text = "1E-05"
                 Else
                     ' Rounding removes the extra digits that appear when a Single is widened to
@@ -350,10 +350,10 @@ Public Class AS_PressureTemperatureLimitsUC
                 End If
 
             Else
-                TXT_MinimumTemperatureLimit.Text = (Units_Mod.ConvertTemperature(CommonNumbers.CSingle(TXT_MinimumTemperatureLimit.Text), CurrentTempUnits, CMB_TemperatureLimitUnits.AFTListSelectedNameText).ToString("G7"))
+                TXT_MinimumTemperatureLimit.Text = (Units_Mod.ConvertTemperature(CommonNumbers.CSingle(TXT_MinimumTemperatureLimit.Text), CurrentTempUnits, CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText).ToString("G7"))
             End If
 
-            CurrentTempUnits = CMB_TemperatureLimitUnits.AFTListSelectedNameText
+            CurrentTempUnits = CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText
         End If
 
     End Sub
@@ -370,27 +370,27 @@ Public Class AS_PressureTemperatureLimitsUC
             If Units_Mod.ConvertPressure(DefaultPresMax, "psia", CurrentPresUnits) = CommonNumbers.CSingle(TXT_MaximumPressureLimit.Text) Then
                 ' Rounding to 12 places removes the digits added by widening Single to Double
                 ' before the value is shown.
-                TXT_MaximumPressureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.AFTListSelectedNameText)), 12).ToString()
+                TXT_MaximumPressureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText)), 12).ToString()
             Else
-                TXT_MaximumPressureLimit.Text = Units_Mod.ConvertPressure(CommonNumbers.CSingle(TXT_MaximumPressureLimit.Text), CurrentPresUnits, CMB_PressureLimitUnits.AFTListSelectedNameText).ToString("G7")
+                TXT_MaximumPressureLimit.Text = Units_Mod.ConvertPressure(CommonNumbers.CSingle(TXT_MaximumPressureLimit.Text), CurrentPresUnits, CMB_PressureLimitUnits.RENVEVIAListSelectedNameText).ToString("G7")
             End If
 
             If Units_Mod.ConvertPressure(DefaultPresMin, "psia", CurrentPresUnits) = CommonNumbers.CSingle(TXT_MinimumPressureLimit.Text) Then
                 Dim ToPresMin As Single
-                ToPresMin = Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.AFTListSelectedNameText)
+                ToPresMin = Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText)
                 ' CDbl(0.001!) is about 0.001000000047497. Rounded to 12 places that shows as
                 ' 0.001000000047, so psia gets the fixed text "0.001".
-                If ToPresMin = DefaultPresMin And CMB_PressureLimitUnits.AFTListSelectedNameText = "psia" Then
+                If ToPresMin = DefaultPresMin And CMB_PressureLimitUnits.RENVEVIAListSelectedNameText = "psia" Then
                     TXT_MinimumPressureLimit.Text = "0.001"
                 Else
                     TXT_MinimumPressureLimit.Text = System.Math.Round(CDbl(ToPresMin), 12).ToString()
                 End If
 
             Else
-                TXT_MinimumPressureLimit.Text = Units_Mod.ConvertPressure(CommonNumbers.CSingle(TXT_MinimumPressureLimit.Text), CurrentPresUnits, CMB_PressureLimitUnits.AFTListSelectedNameText).ToString("G7")
+                TXT_MinimumPressureLimit.Text = Units_Mod.ConvertPressure(CommonNumbers.CSingle(TXT_MinimumPressureLimit.Text), CurrentPresUnits, CMB_PressureLimitUnits.RENVEVIAListSelectedNameText).ToString("G7")
             End If
 
-            CurrentPresUnits = CMB_PressureLimitUnits.AFTListSelectedNameText
+            CurrentPresUnits = CMB_PressureLimitUnits.RENVEVIAListSelectedNameText
 
         End If
 
@@ -403,25 +403,25 @@ Public Class AS_PressureTemperatureLimitsUC
     Private Sub BTN_AppDefaults_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
             Handles BTN_AppDefaults.Click
 
-        TXT_MaximumTemperatureLimit.Text = Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.AFTListSelectedNameText).ToString("G8")
+        TXT_MaximumTemperatureLimit.Text = Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText).ToString("G8")
 
         ' The fixed text avoids the 9.9999997E-06 that rounding the Single default to 13 places
         ' would give.
         If CurrentTempUnits = "deg. R" Then
             TXT_MinimumTemperatureLimit.Text = "1E-05"
         Else
-            TXT_MinimumTemperatureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.AFTListSelectedNameText)), 13).ToString()
+            TXT_MinimumTemperatureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText)), 13).ToString()
         End If
 
 
-        TXT_MaximumPressureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.AFTListSelectedNameText)), 12).ToString()
+        TXT_MaximumPressureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText)), 12).ToString()
 
         ' CDbl(0.001!) rounded to 12 places would show as 0.001000000047, so psia gets the fixed
         ' text.
         If CurrentPresUnits = "psia" Then
             TXT_MinimumPressureLimit.Text = "0.001"
         Else
-            TXT_MinimumPressureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.AFTListSelectedNameText)), 12).ToString()
+            TXT_MinimumPressureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText)), 12).ToString()
         End If
 
     End Sub

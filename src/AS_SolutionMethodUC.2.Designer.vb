@@ -11,7 +11,7 @@ Partial Class AS_SolutionMethodUC
     Public WithEvents Label3 As Label
     Public WithEvents FRM_Pressure As GroupBox
     Public WithEvents _FRM_TabFolder_1 As Panel
-    Public WithEvents SSTab_Tolerance As AFTTabPage
+    Public WithEvents SSTab_Tolerance As RENVEVIATabPage
     Public WithEvents TXT_AutoDetect As TextBox
     Public WithEvents TXT_MaxIterations As TextBox
     Public WithEvents TXT_LocalIterations As TextBox
@@ -26,11 +26,11 @@ Partial Class AS_SolutionMethodUC
     Public WithEvents LBL_MinimumPressureLimit As Label
     Public WithEvents FRM_GlobalPressureLimits As GroupBox
     Public WithEvents TXT_LocalIterationTolerance As TextBox
-    Public WithEvents CMB_LocalIteration As AFTComboBox
+    Public WithEvents CMB_LocalIteration As RENVEVIAComboBox
     Public WithEvents LBL_LocalIterationTolerance As Label
     Public WithEvents LBL_LocalIteration As Label
     Public WithEvents FRM_LocalIteration As GroupBox
-    Public WithEvents CMB_MatrixMethod As AFTComboBox
+    Public WithEvents CMB_MatrixMethod As RENVEVIAComboBox
     Public WithEvents FRM_MatrixMethod As GroupBox
     Public WithEvents CHK_KeepHistory As CheckBox
     Public WithEvents TXT_ResistanceRelaxation As TextBox
@@ -53,12 +53,12 @@ Partial Class AS_SolutionMethodUC
     Public WithEvents CHK_NoFlowBalance As CheckBox
     Public WithEvents FRM_Disable As GroupBox
     Public WithEvents _FRM_TabFolder_2 As Panel
-    Public WithEvents SSTab_General As AFTTabPage
+    Public WithEvents SSTab_General As RENVEVIATabPage
     Public WithEvents TXT_SolverNonprogress As TextBox
     Public WithEvents LBL_SolverNonprogress As Label
     Public WithEvents FRM_SolverNonprogress As GroupBox
     Public WithEvents _FRM_TabFolder_3 As Panel
-    Public WithEvents SSTab_OptimizationSpecific As AFTTabPage
+    Public WithEvents SSTab_OptimizationSpecific As RENVEVIATabPage
     Public WithEvents BTN_Help As Button
     Public WithEvents BTN_AppDefaults As Button
     Public WithEvents LBL_ReadOnly As Label

@@ -25,7 +25,7 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents TXT_NumSegments As System.Windows.Forms.TextBox
     Public WithEvents OPT_Recommended As System.Windows.Forms.RadioButton
     Public WithEvents OPT_UserSpecified As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_MethodType As AFTComboBox
+    Public WithEvents CMB_MethodType As RENVEVIAComboBox
     Public WithEvents LBL_Method As System.Windows.Forms.Label
 
 

@@ -41,7 +41,7 @@ Partial Class AS_SolutionMethodUC
         Me.OPT_UserSpecified = New System.Windows.Forms.RadioButton()
         Me.LBL_Method = New System.Windows.Forms.Label()
         Me.CMB_MethodType = New CodeBase.RENVEVIAComboBox()
-        Me.BTN_SameAsParent = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit()
         Me.CMB_IsothermalTemperatureUnits = New CodeBase.SelteVel()
         Me.SSTab_SolutionMethod = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
@@ -401,7 +401,7 @@ Partial Class AS_SolutionMethodUC
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(526, 345)
         Me.BTN_Help.Name = "BTN_Help"
@@ -556,7 +556,7 @@ Partial Class AS_SolutionMethodUC
         '
         Me.BTN_SameAsParent.AutoSize = True
         Me.BTN_SameAsParent.ContextMenuStrip = Me.cmData
-        Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SameAsParent.Location = New System.Drawing.Point(516, 319)
         Me.BTN_SameAsParent.Name = "BTN_SameAsParent"

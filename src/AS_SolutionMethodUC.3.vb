@@ -89,7 +89,7 @@ Partial Friend Class AS_SolutionMethodUC
         End If
 
         ' For example, "RENVEVIA X" gives "X &Defaults". The & makes D the access key.
-        BTN_AdvDefaults.Text = RENVEVIAAppName.Replace("RENVEVIA", "").Trim & " &Defaults"
+        BTN_AdvDefaults.Text = AFTAppName.Replace("RENVEVIA", "").Trim & " &Defaults"
 
         Me.Visible = True
         Cursor.Current = System.Windows.Forms.Cursors.Default

@@ -354,7 +354,7 @@ Partial Class AS_SolutionMethodUC
             ' Stores the CheckState itself, so an indeterminate box stays distinct from a checked
             ' one.
             .KeepHistory = CHK_KeepHistory.CheckState
-            .MatrixMethod = CMB_MatrixMethod.AFTListSelectedValue()
+            .MatrixMethod = CMB_MatrixMethod.RENVEVIAListSelectedValue()
             ' An empty field stores zero.
             If Not String.IsNullOrEmpty(TXT_AutoDetect.Text) Then
                 .MaxIterBetweenFlowChangeLowering = CommonNumbers.CInteger(TXT_AutoDetect.Text, False)

@@ -22,7 +22,7 @@ Partial Friend Class AS_SolutionMethodUC
     Friend WithEvents mMaximumIterationData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mTemperatureLimitData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAllData As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SSTab_SpecialControls As AFTTabPage
+    Friend WithEvents SSTab_SpecialControls As RENVEVIATabPage
     Friend WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Friend WithEvents FRM_SlurryParams As System.Windows.Forms.GroupBox
     Friend WithEvents TXT_VsmMultiplier As System.Windows.Forms.TextBox
@@ -45,7 +45,7 @@ Partial Friend Class AS_SolutionMethodUC
     ''' full. The Imports at the top already brings that namespace in, so the prefix does not change
     ''' which type is used.
     ''' </summary>
-    Friend WithEvents BTN_SameAsParent As Analysis.AFTButtonSplit
+    Friend WithEvents BTN_SameAsParent As AFTButtonSplit
 
 	''' <summary>
 	''' None of these state flags are initialised here, so each one starts as False when the control

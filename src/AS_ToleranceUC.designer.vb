@@ -20,7 +20,7 @@ Partial Class AS_ToleranceUC
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents BTN_SetAsDefault As System.Windows.Forms.Button
     Public WithEvents BTN_UserDefault As System.Windows.Forms.Button
-    Public WithEvents SSTab_SolutionMethod As AFTTabPage
+    Public WithEvents SSTab_SolutionMethod As RENVEVIATabPage
     Public WithEvents OPT_EnthalpyToleranceType_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnthalpyToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Enthalpy_Tolerance_Relative As System.Windows.Forms.TextBox
@@ -67,9 +67,9 @@ Partial Class AS_ToleranceUC
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents FRM_Pressure As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_Tolerance As AFTTabPage
-    Public WithEvents SSTab_General As AFTTabPage
-    Public WithEvents SSTab_OptimizationSpecific As AFTTabPage
+    Public WithEvents SSTab_Tolerance As RENVEVIATabPage
+    Public WithEvents SSTab_General As RENVEVIATabPage
+    Public WithEvents SSTab_OptimizationSpecific As RENVEVIATabPage
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_AppDefaults As System.Windows.Forms.Button
     Friend WithEvents cmData As ContextMenuStrip
@@ -78,7 +78,7 @@ Partial Class AS_ToleranceUC
     Friend WithEvents mMaximumIterationData As ToolStripMenuItem
     Friend WithEvents mTemperatureLimitData As ToolStripMenuItem
     Friend WithEvents mAllData As ToolStripMenuItem
-    Friend WithEvents SSTab_SpecialControls As AFTTabPage
+    Friend WithEvents SSTab_SpecialControls As RENVEVIATabPage
     Friend WithEvents _FRM_TabFolder_4 As Panel
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents mSolutionMethodData As ToolStripMenuItem
@@ -153,12 +153,12 @@ Partial Class AS_ToleranceUC
         Me.mAllData = New System.Windows.Forms.ToolStripMenuItem()
         Me.PNL_Buttons = New System.Windows.Forms.Panel()
         Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit()
-        Me.SSTab_SolutionMethod = New CodeBase.AFTTabPage()
-        Me.SSTab_Tolerance = New CodeBase.AFTTabPage()
+        Me.SSTab_SolutionMethod = New CodeBase.RENVEVIATabPage()
+        Me.SSTab_Tolerance = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
-        Me.SSTab_General = New CodeBase.AFTTabPage()
-        Me.SSTab_OptimizationSpecific = New CodeBase.AFTTabPage()
-        Me.SSTab_SpecialControls = New CodeBase.AFTTabPage()
+        Me.SSTab_General = New CodeBase.RENVEVIATabPage()
+        Me.SSTab_OptimizationSpecific = New CodeBase.RENVEVIATabPage()
+        Me.SSTab_SpecialControls = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel()
         Me.FRM_EnthalpyTolerance.SuspendLayout()
         Me.FRM_ConcentrationTolerance.SuspendLayout()

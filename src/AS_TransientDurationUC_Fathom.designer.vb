@@ -98,7 +98,7 @@ Partial Class AS_TransientDurationUC_Fathom
         Me.mFiniteTankCalc = New System.Windows.Forms.ToolStripMenuItem()
         Me.mAllData = New System.Windows.Forms.ToolStripMenuItem()
         Me.BTN_Help = New System.Windows.Forms.Button()
-        Me.BTN_SameAsParent = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit()
         Me.FRM_TimeOutput.SuspendLayout()
         Me.FRM_Time.SuspendLayout()
         Me.FRM_FiniteDifference.SuspendLayout()
@@ -405,7 +405,7 @@ Partial Class AS_TransientDurationUC_Fathom
         Me.BTN_Defaults.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Defaults.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Defaults.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Defaults.Image = My.Resources.Resources.renvevia16_load
+        Me.BTN_Defaults.Image = My.Resources.Resources.aft16_load
         Me.BTN_Defaults.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Defaults.Location = New System.Drawing.Point(315, 81)
         Me.BTN_Defaults.Name = "BTN_Defaults"
@@ -562,7 +562,7 @@ Partial Class AS_TransientDurationUC_Fathom
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(15, 364)
         Me.BTN_Help.Name = "BTN_Help"
@@ -576,7 +576,7 @@ Partial Class AS_TransientDurationUC_Fathom
         'BTN_SameAsParent
         '
         Me.BTN_SameAsParent.ContextMenuStrip = Me.mSameAs
-        Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SameAsParent.Location = New System.Drawing.Point(17, 338)
         Me.BTN_SameAsParent.Name = "BTN_SameAsParent"
@@ -622,5 +622,5 @@ Partial Class AS_TransientDurationUC_Fathom
     Friend WithEvents mIntermediateOutput As ToolStripMenuItem
     Friend WithEvents mFiniteTankCalc As ToolStripMenuItem
     Friend WithEvents mAllData As ToolStripMenuItem
-    Friend WithEvents BTN_SameAsParent As RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As AFTButtonSplit
 End Class

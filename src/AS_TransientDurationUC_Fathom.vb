@@ -393,7 +393,7 @@ Friend Class AS_TransientDurationUC_Fathom
                                         ByVal Offset As Size,
                                         Optional ByVal ParentControl As Control = Nothing)
         Dim ImageBox As New System.Windows.Forms.PictureBox
-        ImageBox.Image = My.Resources.Resources.renvevia16_AnalysisSetup_Undefined
+        ImageBox.Image = My.Resources.Resources.aft16_AnalysisSetup_Undefined
         ImageBox.BackColor = BackColor
         ImageBox.Size = New Size(16, 16)
         ' Without a parent the marker is never added to any control, so it can never appear.

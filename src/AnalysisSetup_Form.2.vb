@@ -52,10 +52,6 @@ Partial Public Class AnalysisSetup_Form
 
     Friend Cancelled As Boolean = False '' '' Flag to track status of sub-form cancellation state set in subordinate code
     '' '' '' Initialize Form Variables
-    Private Enum application
-        Fathom
-        Arrow
-    End Enum
     ''' <summary>
     ''' The default is Fathom unless other code sets it.
     ''' </summary>

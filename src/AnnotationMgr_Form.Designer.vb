@@ -21,7 +21,7 @@ Partial Class AnnotationMgr_Form
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     Public WithEvents BTN_Hide As System.Windows.Forms.Button
-    Public WithEvents LST_Scenarios As AFTListBox
+    Public WithEvents LST_Scenarios As RENVEVIAListBox
     Public WithEvents BTN_RemoveScenario As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -49,7 +49,7 @@ Partial Class AnnotationMgr_Form
         Me.tb_Delete = New System.Windows.Forms.ToolStripButton()
         Me.tbClose = New System.Windows.Forms.ToolStripButton()
         Me.BTN_Help = New System.Windows.Forms.Button()
-        Me.LST_Scenarios = New AFTListBox()
+        Me.LST_Scenarios = New RENVEVIAListBox()
         Me.BTN_Hide = New System.Windows.Forms.Button()
         Me.BTN_RemoveScenario = New System.Windows.Forms.Button()
         Me.mTreelist_Annotations = New System.Windows.Forms.ContextMenuStrip(Me.components)

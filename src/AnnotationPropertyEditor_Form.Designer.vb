@@ -44,7 +44,7 @@ Partial Class AnnotationPropertyEditor_Form
         Me.PgAlphabeticalCheckButton1 = New DevExpress.XtraVerticalGrid.PGAlphabeticalCheckButton()
         Me.chkGrid = New System.Windows.Forms.CheckBox()
         Me.PgSearchControl1 = New DevExpress.XtraVerticalGrid.PGSearchControl()
-        Me.RenveviaButtonSplit1 = New RENVEVIAButtonSplit()
+        Me.RenveviaButtonSplit1 = New AFTButtonSplit()
         Me.mDefault = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mDefaultSet = New System.Windows.Forms.ToolStripMenuItem()
         Me.mDefaultUser = New System.Windows.Forms.ToolStripMenuItem()
@@ -206,7 +206,7 @@ Partial Class AnnotationPropertyEditor_Form
         Me.chkGrid.Appearance = System.Windows.Forms.Appearance.Button
         Me.chkGrid.AutoSize = True
         Me.chkGrid.FlatAppearance.BorderSize = 0
-        Me.chkGrid.Image = My.Resources.Resources.RENVEVIA16_Graph_ShowData
+        Me.chkGrid.Image = My.Resources.Resources.AFT16_Graph_ShowData
         Me.chkGrid.Location = New System.Drawing.Point(59, 3)
         Me.chkGrid.Name = "chkGrid"
         Me.chkGrid.Size = New System.Drawing.Size(22, 22)
@@ -262,7 +262,7 @@ Partial Class AnnotationPropertyEditor_Form
         '
         'btnHelp
         '
-        Me.btnHelp.Image = My.Resources.Resources.renvevia16_Help
+        Me.btnHelp.Image = My.Resources.Resources.aft16_Help
         Me.btnHelp.Location = New System.Drawing.Point(268, 2)
         Me.btnHelp.Name = "btnHelp"
         Me.btnHelp.Size = New System.Drawing.Size(25, 23)
@@ -325,7 +325,7 @@ Partial Class AnnotationPropertyEditor_Form
     Friend WithEvents PgSearchControl1 As DevExpress.XtraVerticalGrid.PGSearchControl
     Friend WithEvents chkGrid As System.Windows.Forms.CheckBox
     Friend WithEvents RepositoryItemCheckEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
-    Friend WithEvents RenveviaButtonSplit1 As RENVEVIAButtonSplit
+    Friend WithEvents RenveviaButtonSplit1 As AFTButtonSplit
     Friend WithEvents btnHelp As System.Windows.Forms.Button
     Friend WithEvents mDefault As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mDefaultSet As System.Windows.Forms.ToolStripMenuItem

@@ -77,7 +77,7 @@ Partial Class Annotation_Form
         Me.txt_Name = New System.Windows.Forms.TextBox
         Me.pnlText = New System.Windows.Forms.GroupBox
         Me.txtLabel = New System.Windows.Forms.TextBox
-        Me.chkAlign = New RENVEVIAContentAlign
+        Me.chkAlign = New AFTContentAlign
         Me.Label3 = New System.Windows.Forms.Label
         Me.CHK_ShowText = New System.Windows.Forms.CheckBox
         Me.BTN_SelectColor_Text = New System.Windows.Forms.Button
@@ -107,7 +107,7 @@ Partial Class Annotation_Form
         Me.CHK_ShowLine = New System.Windows.Forms.CheckBox
         Me.FRM_Line = New System.Windows.Forms.GroupBox
         Me.Label6 = New System.Windows.Forms.Label
-        Me.chkStartPoint = New RENVEVIAContentAlign
+        Me.chkStartPoint = New AFTContentAlign
         Me.lblArrowSize = New System.Windows.Forms.Label
         Me.lblLineWidth = New System.Windows.Forms.Label
         Me.tbArrowsize = New System.Windows.Forms.TrackBar
@@ -144,7 +144,7 @@ Partial Class Annotation_Form
         Me.OPT_ShowOnlyIn_Current = New System.Windows.Forms.RadioButton
         Me.LST_ShowInScenario = New RENVEVIACheckedListBox
         Me.groupbox1 = New System.Windows.Forms.GroupBox
-        Me.DiagramAn = New RENVEVIADiagram()
+        Me.DiagramAn = New AFTDiagram()
         Me.Label2 = New System.Windows.Forms.Label
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.CMD_UseDefault = New System.Windows.Forms.Button
@@ -273,7 +273,7 @@ Partial Class Annotation_Form
         '
         'chkAlign
         '
-        Me.chkAlign.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.ContentAlignment
+        Me.chkAlign.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.ContentAlignment
         Me.chkAlign.BackColor = System.Drawing.SystemColors.ButtonShadow
         Me.chkAlign.ButtonColor = System.Drawing.Color.Empty
         Me.chkAlign.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -661,7 +661,7 @@ Partial Class Annotation_Form
         '
         'chkStartPoint
         '
-        Me.chkStartPoint.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.ContentAlignment
+        Me.chkStartPoint.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.ContentAlignment
         Me.chkStartPoint.BackColor = System.Drawing.SystemColors.ButtonShadow
         Me.chkStartPoint.ButtonColor = System.Drawing.Color.Empty
         Me.chkStartPoint.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -1124,8 +1124,8 @@ Partial Class Annotation_Form
         '
         'DiagramAn
         '
-        Me.DiagramAn.RENVEVIALastSelection = Nothing
-        Me.DiagramAn.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line
+        Me.DiagramAn.AFTLastSelection = Nothing
+        Me.DiagramAn.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line
         Me.DiagramAn.AllowCopy = False
         Me.DiagramAn.AllowDragOut = False
         Me.DiagramAn.ArrowMoveLarge = 10.0!
@@ -1177,7 +1177,7 @@ Partial Class Annotation_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(150, 336)
         Me.BTN_Help.Name = "BTN_Help"
@@ -1193,7 +1193,7 @@ Partial Class Annotation_Form
         Me.CMD_UseDefault.BackColor = System.Drawing.SystemColors.Control
         Me.CMD_UseDefault.Cursor = System.Windows.Forms.Cursors.Default
         Me.CMD_UseDefault.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.CMD_UseDefault.Image = My.Resources.Resources.renvevia16_load
+        Me.CMD_UseDefault.Image = My.Resources.Resources.aft16_load
         Me.CMD_UseDefault.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.CMD_UseDefault.Location = New System.Drawing.Point(322, 336)
         Me.CMD_UseDefault.Name = "CMD_UseDefault"
@@ -1226,7 +1226,7 @@ Partial Class Annotation_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(75, 336)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -1242,7 +1242,7 @@ Partial Class Annotation_Form
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(15, 336)
         Me.BTN_OK.Name = "BTN_OK"
@@ -1327,7 +1327,7 @@ Partial Class Annotation_Form
     Friend WithEvents pnlBorder As System.Windows.Forms.GroupBox
     Friend WithEvents pnlText As System.Windows.Forms.GroupBox
     Friend WithEvents groupbox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents DiagramAn As RENVEVIADiagram
+    Friend WithEvents DiagramAn As AFTDiagram
     Friend WithEvents groupbox4 As System.Windows.Forms.GroupBox
     Friend WithEvents lblWidth As System.Windows.Forms.Label
     Friend WithEvents tbWidth As System.Windows.Forms.TrackBar
@@ -1350,12 +1350,12 @@ Partial Class Annotation_Form
     Friend WithEvents rbOrderBottom As System.Windows.Forms.RadioButton
     Friend WithEvents rbOrderTop As System.Windows.Forms.RadioButton
     Public WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents chkAlign As RENVEVIAContentAlign
+    Friend WithEvents chkAlign As AFTContentAlign
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents chkStartPoint As RENVEVIAContentAlign
+    Friend WithEvents chkStartPoint As AFTContentAlign
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents chk_AllowSelect As System.Windows.Forms.CheckBox

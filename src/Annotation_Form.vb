@@ -14,7 +14,7 @@ Imports DevExpress.XtraGrid
 Friend Class Annotation_Form
 	Inherits System.Windows.Forms.Form
 	
-	Friend CurrentGoAnnotation As RENVEVIAView_Annotation
+	Friend CurrentGoAnnotation As AFTView_Annotation
 	Friend ParentFormType As Integer 'Workspace or Visual Report
 	Friend ObjIndex As Integer
 	Friend AnchorX As Single 'TrueX2 value
@@ -37,7 +37,7 @@ Friend Class Annotation_Form
 	''' <summary>
 	''' Preview object. LoadObjData replaces it with a copy of the annotation being edited.
 	''' </summary>
-	Private GoAnnot As RENVEVIAView_Annotation = New RENVEVIAView_Annotation
+	Private GoAnnot As AFTView_Annotation = New AFTView_Annotation
     Private mvarFormUsageType As formusageEnum    'Contains type of annotation being edited
     Private mvarEditAnnotList As DynamicArray    'When editing a group of annotations, this stores the annotations to be edited
     'local annotation object used for showing the annotation as it is being edited in the globa editor
@@ -57,7 +57,7 @@ Friend Class Annotation_Form
         Dim EditAnnotationCtr As Integer
 
 
-        TempAnnotation = New Annotation(New RENVEVIAView_Annotation)
+        TempAnnotation = New Annotation(New AFTView_Annotation)
         TransferAnnotationData(TempAnnotation, True)
         With New CopyDataFromPipeJct_Form
             .OtherObjTag = 0
@@ -166,8 +166,8 @@ Friend Class Annotation_Form
 
             ' The preview edits a copy, line included, so changes stay off the real diagram object
             ' until OK.
-            GoAnnot = CType(TempAnnotObj.GoAnnotation.Copy, RENVEVIAView_Annotation)
-            GoAnnot.Line = CType(TempAnnotObj.GoAnnotation.Line.Copy, RENVEVIADiagramAnnotationLine)
+            GoAnnot = CType(TempAnnotObj.GoAnnotation.Copy, AFTView_Annotation)
+            GoAnnot.Line = CType(TempAnnotObj.GoAnnotation.Line.Copy, AFTDiagramAnnotationLine)
             ' Fixed preview box of 256 x 160 at (32, 32), so its bottom centre is (32 + 128, 32 +
             ' 160) = (160, 192). The line end is pinned there below.
             GoAnnot.Top = 32
@@ -295,7 +295,7 @@ Friend Class Annotation_Form
 		' the result to every index in LocalList.
 		If ObjIndex = 0 Then
 			'Editing a group of annotations
-			AnnotationObj = New Annotation(New RENVEVIAView_Annotation)
+			AnnotationObj = New Annotation(New AFTView_Annotation)
 			Me.Text = "Global Annotation Edit"
 			mvarFormUsageType = formusageEnum.formUsageGlobalEdit
 			mvarEditAnnotList = New DynamicArray
@@ -491,7 +491,7 @@ Friend Class Annotation_Form
             Exit Sub
         End If
         Cursor.Current = Cursors.WaitCursor
-        NewAnnotationObj = New Annotation(New RENVEVIAView_Annotation)
+        NewAnnotationObj = New Annotation(New AFTView_Annotation)
 
         ' Built as a temp object, so the saved default is workspace-anchored and shown in all
         ' scenarios.
@@ -517,7 +517,7 @@ Friend Class Annotation_Form
 
         DefaultAnnotation = Read_INI_AnnotDefault()
 
-        AnnotationObj = New Annotation(New RENVEVIAView_Annotation)
+        AnnotationObj = New Annotation(New AFTView_Annotation)
         AnnotationObj.ParseData(DefaultAnnotation, GlobalDeclarations.appNumbers.appNumberCurrent, 0)
 
         ' Goes through the same loading path as opening the dialog, replacing GoAnnot with a copy
@@ -624,8 +624,8 @@ Friend Class Annotation_Form
                 AnAnnotation.GoAnnotation.Movable = True
 
                 AnAnnotation.GoAnnotation.Line.lockedalign = CurrentGoAnnotation.Line.lockedalign
-                AnAnnotation.ImageKeepAspectRatio = CurrentGoAnnotation.RENVEVIAAnnotation.ImageKeepAspectRatio
-                AnAnnotation.ImageStretch = CurrentGoAnnotation.RENVEVIAAnnotation.ImageStretch
+                AnAnnotation.ImageKeepAspectRatio = CurrentGoAnnotation.AFTAnnotation.ImageKeepAspectRatio
+                AnAnnotation.ImageStretch = CurrentGoAnnotation.AFTAnnotation.ImageStretch
 
                 If rbOrderTop.Checked Then
                     AnAnnotation.Zorder = 0
@@ -633,7 +633,7 @@ Friend Class Annotation_Form
                     AnAnnotation.Zorder = -1
                 End If
 
-                AnAnnotation.TextAlignment = CurrentGoAnnotation.RENVEVIAAnnotation.TextAlignment
+                AnAnnotation.TextAlignment = CurrentGoAnnotation.AFTAnnotation.TextAlignment
                 ' The start-point control wins over the alignment copied a few lines up.
                 AnAnnotation.GoAnnotation.Line.lockedalign = chkStartPoint.Value
                 ' Looked up again by Go object so ObjIndex matches the stored annotation for the
@@ -740,7 +740,7 @@ Friend Class Annotation_Form
 	''' Prepares the dialog for one note on the given diagram. Unlike ShowManagerAnnotation, it does
 	''' not call ShowDialog.
 	''' </summary>
-	Friend Sub ShowAnnotation(ByVal Diagram As RENVEVIADiagram, ByVal Annot As RENVEVIAView_Annotation)
+	Friend Sub ShowAnnotation(ByVal Diagram As AFTDiagram, ByVal Annot As AFTView_Annotation)
 		Dim AnnotationObj As Annotation
 		
 		LoadStaticInfo()
@@ -1152,21 +1152,21 @@ Friend Class Annotation_Form
     End Sub
 
     Private Sub chkStretch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
-        GoAnnot.RENVEVIAAnnotation.ImageStretch = chkStretch.Checked
+        GoAnnot.AFTAnnotation.ImageStretch = chkStretch.Checked
         DiagramAn.Refresh()
     End Sub
 
     Private Sub chkAspect_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAspect.CheckedChanged
-        GoAnnot.RENVEVIAAnnotation.ImageKeepAspectRatio = chkAspect.Checked
+        GoAnnot.AFTAnnotation.ImageKeepAspectRatio = chkAspect.Checked
         DiagramAn.Refresh()
     End Sub
 
-    Private Sub chkAlign_ValueChanged(ByVal o As RENVEVIAContentAlign) Handles chkAlign.ValueChanged
-        GoAnnot.RENVEVIAAnnotation.TextAlignment = chkAlign.Value
+    Private Sub chkAlign_ValueChanged(ByVal o As AFTContentAlign) Handles chkAlign.ValueChanged
+        GoAnnot.AFTAnnotation.TextAlignment = chkAlign.Value
         DiagramAn.Refresh()
     End Sub
 
-    Private Sub chkStartPoint_ValueChanged(ByVal o As RENVEVIAContentAlign) Handles chkStartPoint.ValueChanged
+    Private Sub chkStartPoint_ValueChanged(ByVal o As AFTContentAlign) Handles chkStartPoint.ValueChanged
         GoAnnot.Line.lockedalign = chkStartPoint.Value
         ' Align repositions the start for the new alignment before the refresh.
         GoAnnot.Line.Align()

@@ -536,7 +536,7 @@ Partial Friend Class AreaChange_Form
             'transfer the designn alert data
             With FormJctObj
                 .ClearAllDesignAlerts()
-                For Each item As RENVEVIAListItem In LST_DesignAlerts.CheckedItems
+                For Each item As AFTListItem In LST_DesignAlerts.CheckedItems
                     .AddDesignAlert(item.Value, 2, ComponentData.objtypesEnum.objtypeJct)
                 Next item
 

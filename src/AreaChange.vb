@@ -913,12 +913,12 @@ Friend Class AreaChange
         Return (MDParamIndex(iMDParam) > 0)
 
     End Function
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
         'Purpose: select the appropriate parameters in a listbox;
         'Inputs: LocalList - the listbox of options
         With LocalList
-            For I As Integer = 0 To .AFTList.Count - 1
-                .SetItemChecked(I, JctTypeMDParamIsSelected(LocalList.AFTList(I).Value))
+            For I As Integer = 0 To .RENVEVIAList.Count - 1
+                .SetItemChecked(I, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(I).Value))
             Next I
         End With
 

@@ -18,7 +18,7 @@ Partial Friend Class AreaChange_Form
 	Public WithEvents BTN_DAAll As System.Windows.Forms.Button
 	Public WithEvents BTN_DANone As System.Windows.Forms.Button
 	Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-	Public WithEvents LST_DesignAlerts As AFT.AFTCheckedListBox
+	Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
 #End Region
 
 #Region "Interface"
@@ -44,13 +44,13 @@ Partial Friend Class AreaChange_Form
 		End Set
 	End Property
 
-	Public ReadOnly Property cCMB_CustomList() As AFT.AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
+	Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
 		Get
 			cCMB_CustomList = CMB_CustomList
 		End Get
 	End Property
 
-	Public ReadOnly Property cCMB_Name() As AFT.AFTComboBox Implements iCommonJunctionForm.cCMB_Name
+	Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
 		Get
 			cCMB_Name = CMB_Name
 		End Get
@@ -120,7 +120,7 @@ Partial Friend Class AreaChange_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
@@ -168,7 +168,7 @@ Partial Friend Class AreaChange_Form
         End Get
     End Property
 
-    Public ReadOnly Property cTab_Specs() As AFTTabPage Implements iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             cTab_Specs = TAB_Notes
         End Get
@@ -269,7 +269,7 @@ Partial Friend Class AreaChange_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return CMB_BaseAreaType
         End Get
@@ -479,7 +479,7 @@ Err_Handler:
                 CMB_UserBaseAreaUnits.BindStart()
                 TXT_UserBaseArea.Text = ""
             Else
-                Select Case CMB_BaseAreaType.AFTListSelectedValue
+                Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
                     ' These methods take the area from the connected pipes, so the user entry is
                     ' cleared and locked.
                     Case Units_Mod.readoutunitsOption.readoutOptionConnPipeMethod, Units_Mod.readoutunitsOption.readoutOptionMinPipeMethod, Units_Mod.readoutunitsOption.readoutOptionMaxPipeMethod, Units_Mod.readoutunitsOption.readoutOptionConnPipeArea
@@ -670,7 +670,7 @@ ErrHand:
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
             ' The list only displays undefined items, so any selection is cleared at once.
-            If .AFTList.Count > 0 Then
+            If .RENVEVIAList.Count > 0 Then
                 .SelectedIndex = -1
             End If
         End With

@@ -85,10 +85,10 @@ PROC_ERR:
         ' treated as a junction. Parent copies pass tag 0.
         If Selected = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
             'coming from the options in the user component library.
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             CopyOtherJct(OtherJctIndex, 0, True)
         Else
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             OtherJctTag = JctObj(OtherJctIndex).Number
             If OtherJctIndex = CurrentJctIndex Then
                 Exit Sub
@@ -316,7 +316,7 @@ PROC_ERR:
         ' The base types that make this field required (2 and 3) are the same ones highlighted on
         ' F2.
         Junction_Mod.ValidateInput(TXT_UserBaseArea, New List(Of Func(Of String)) From {
-            Function() If(CMB_BaseAreaType.AFTListSelectedValue().Equals(2) OrElse CMB_BaseAreaType.AFTListSelectedValue().Equals(3), Junction_Mod.ValidateRequiredInput(TXT_UserBaseArea), Nothing),
+            Function() If(CMB_BaseAreaType.RENVEVIAListSelectedValue().Equals(2) OrElse CMB_BaseAreaType.RENVEVIAListSelectedValue().Equals(3), Junction_Mod.ValidateRequiredInput(TXT_UserBaseArea), Nothing),
             Function() Junction_Mod.ValidateNumericInput(TXT_UserBaseArea),
             Function() CommonControls.ValidateParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMinimum)
         }, TTP_InputInvalid)
@@ -388,7 +388,7 @@ PROC_ERR:
                     End If
                 End If
 
-                BaseType = CMB_BaseAreaType.AFTListSelectedValue
+                BaseType = CMB_BaseAreaType.RENVEVIAListSelectedValue
                 If BaseType = 2 Or BaseType = 3 Then TXT_UserBaseArea.BackColor = BackColor
             Else
                 ' Turning highlighting off restores editable boxes to the window colour and
@@ -526,7 +526,7 @@ PROC_ERR:
             TAB_Sizing.TabVisible = False
         End If
 
-        Dim colWidth As Integer = CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, {50})
+        Dim colWidth As Integer = CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, {50})
 
         TAB_Specs.SelectedIndex = 0
 

@@ -34,18 +34,18 @@ Partial Class AreaChange_Form
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_RestrictedAreaUnits As SelteVel
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_BaseAreaType As AFTComboBox
+    Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_UserBaseAreaUnits As SelteVel
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
@@ -66,7 +66,7 @@ Partial Class AreaChange_Form
     Public WithEvents IMG_ExpansionAbrupt As System.Windows.Forms.PictureBox
     Public WithEvents IMG_ExpansionCone As System.Windows.Forms.PictureBox
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_AreaChangeModel As AFTTabPage
+    Public WithEvents TAB_AreaChangeModel As RENVEVIATabPage
     Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
     Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox

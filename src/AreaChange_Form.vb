@@ -14,7 +14,7 @@ Partial Friend Class AreaChange_Form
     ''' </summary>
     Public TTP_InputInvalid As System.Windows.Forms.ToolTip
     Friend WithEvents TXT_BaseArea As TextBox
-    Friend WithEvents TAB_DesignAlerts As AFTTabPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents LBL_LayersInfoHelp As LinkLabel
 
     ''' <summary>

@@ -1962,10 +1962,10 @@ ErrorHandler:
         Return (MDParamIndex(iMDParam) > 0) 'data not selected if return value of searching dynamic array is zero
     End Function
 
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
         With LocalList
-            For i = 0 To .AFTList.Count - 1
-                .SetItemChecked(i, JctTypeMDParamIsSelected(.AFTList(i).Value))
+            For i = 0 To .RENVEVIAList.Count - 1
+                .SetItemChecked(i, JctTypeMDParamIsSelected(.RENVEVIAList(i).Value))
             Next
         End With
 

@@ -11,7 +11,7 @@ Partial Class AssignedFlow_Form
     Public WithEvents LBL_Frequency As System.Windows.Forms.Label
     Public WithEvents FRM_Periodic As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As CodeBase.AFTTabPage
+    Public WithEvents TAB_Transient As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_ReferencePressure As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ReferencePressure As System.Windows.Forms.TextBox
     Public WithEvents CMB_ReferencePressureUnits As SelteVel
@@ -19,7 +19,7 @@ Partial Class AssignedFlow_Form
     Public WithEvents OPT_ReferencePressure_Head As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ReferencePressure As System.Windows.Forms.GroupBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
-    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents CMB_IconSize As RENVEVIAComboBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
@@ -46,8 +46,8 @@ Partial Class AssignedFlow_Form
     Public WithEvents OPT_SpecialCondition_FlowOff As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As CodeBase.AFTTabPage
-    Public WithEvents LST_CostsInfo As CodeBase.AFTListBox
+    Public WithEvents TAB_Optional As CodeBase.RENVEVIATabPage
+    Public WithEvents LST_CostsInfo As CodeBase.RENVEVIAListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
@@ -55,7 +55,7 @@ Partial Class AssignedFlow_Form
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As CodeBase.AFTTabPage
+    Public WithEvents TAB_Sizing As CodeBase.RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel

@@ -428,11 +428,11 @@ Partial Friend Class AssignedFlow_Form
 
         ' The parent entry is recognised only by this exact text at list position 0.
         If CMB_SameAs.Text = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue()
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue()
             CopyParentData = True
             CopyOtherJct(OtherJctIndex, 0, CopyParentData)
         Else
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue()
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue()
             OtherJctTag = JctObj(OtherJctIndex).Number
 
             If OtherJctIndex = CurrentJctIndex Then Exit Sub

@@ -85,7 +85,7 @@ Partial Friend Class AssignedFlow_Form
 
                         ' Grid rows are sized to the point count before filling. Rows start at 1,
                         ' and columns 1 to 3 hold X and the two Y values.
-                        GRD_TransientData_FirstTransient.ResetMaxGridRowsOnDataLoad(.TransientData(DatasetNum).NumDataPoints)
+                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .TransientData(DatasetNum).NumDataPoints)
                         TempTransientDataSet = .TransientData(DatasetNum)
                         For ItemCounter = 1 To TempTransientDataSet.NumDataPoints
                             With TempTransientDataSet
@@ -118,7 +118,7 @@ Partial Friend Class AssignedFlow_Form
 
                     Case 1 'Second transient dataset
 
-                        GRD_TransientData_SecondTransient.ResetMaxGridRowsOnDataLoad(.TransientData(DatasetNum).NumDataPoints)
+                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, .TransientData(DatasetNum).NumDataPoints)
                         TempTransientDataSet = .TransientData(DatasetNum)
                         For ItemCounter = 1 To TempTransientDataSet.NumDataPoints
                             With TempTransientDataSet
@@ -179,14 +179,14 @@ Partial Friend Class AssignedFlow_Form
                         If .AbsoluteTime >= 1 Then
                             LoadEventsinCombo(CMB_EventParameter_FirstEvent)
                             If .EventParameter(EventNum) >= 0 Then
-                                EventPntr = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(EventNum))
+                                EventPntr = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(EventNum))
                                 If EventPntr >= 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = EventPntr  '31523
                                 If EventPntr = TransEvent_Multi_Condition Then
                                     ' The multi-condition ID is "M" plus the operator padded to
                                     ' three digits, so operator 7 gives "M007".
                                     CType(FRM_EventTab_FirstEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(EventNum), "000")
                                 End If
-                                EventPntr = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(EventNum))
+                                EventPntr = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(EventNum))
                                 EventParam = .EventParameter(EventNum)
                                 ' For events other than timer, steps or cycle, a ValueBetween
                                 ' operator or an operator not found in the list clears the
@@ -203,13 +203,13 @@ Partial Friend Class AssignedFlow_Form
                                 ' so a number never shows against the wrong unit.
                                 TempBln = CMB_EventValueUnits_FirstEvent.Change_ComboBox_ListIndex(.EventValueUnits(EventNum))
                                 If TempBln Then TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(EventNum))
-                                EventPntr = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(EventNum))
+                                EventPntr = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(EventNum))
                                 If EventPntr >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = EventPntr
-                                EventPntr = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(EventNum))
+                                EventPntr = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(EventNum))
                                 If EventPntr >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = EventPntr
-                                EventPntr = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(EventNum))
+                                EventPntr = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(EventNum))
                                 If EventPntr >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = EventPntr
-                                EventPntr = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(EventNum))
+                                EventPntr = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(EventNum))
                                 If EventPntr >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = EventPntr
                             End If
                         End If
@@ -217,12 +217,12 @@ Partial Friend Class AssignedFlow_Form
                         If .AbsoluteTime >= 2 Then
                             LoadEventsinCombo(CMB_EventParameter_SecondEvent)
                             If .EventParameter(EventNum) >= 0 Then
-                                EventPntr = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(EventNum))
+                                EventPntr = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(EventNum))
                                 If EventPntr >= 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = EventPntr
                                 If EventPntr = TransEvent_Multi_Condition Then
                                     CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(EventNum), "000")
                                 End If
-                                EventPntr = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(EventNum))
+                                EventPntr = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(EventNum))
                                 EventParam = .EventParameter(EventNum)
                                 If EventParam <> TransEvent_TimerElapsed And EventParam <> TransEvent_StepsCompleted And EventParam <> TransEvent_Cycle And (.EventOperator(EventNum) = TransEventOp_ValueBetween Or EventPntr = -1) Then
                                     CMB_EventOperator_SecondEvent.ResetText()
@@ -233,13 +233,13 @@ Partial Friend Class AssignedFlow_Form
                                 End If
                                 TempBln = CMB_EventValueUnits_SecondEvent.Change_ComboBox_ListIndex(.EventValueUnits(EventNum))
                                 If TempBln Then TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(EventNum))
-                                EventPntr = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(EventNum))
+                                EventPntr = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(EventNum))
                                 If EventPntr >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = EventPntr
-                                EventPntr = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(EventNum))
+                                EventPntr = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(EventNum))
                                 If EventPntr >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = EventPntr
-                                EventPntr = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(EventNum))
+                                EventPntr = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(EventNum))
                                 If EventPntr >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = EventPntr
-                                EventPntr = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(EventNum))
+                                EventPntr = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(EventNum))
                                 If EventPntr >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = EventPntr
                             End If
                         End If
@@ -394,7 +394,7 @@ Partial Friend Class AssignedFlow_Form
         ' selection is reset so inserting it does not pick it.
         ItemCounter = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If ItemCounter > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ItemCounter)    '8/20/02
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ItemCounter)    '8/20/02
             CMB_SameAs.SelectedIndex = -1
         End If
 
@@ -433,7 +433,7 @@ Partial Friend Class AssignedFlow_Form
 	Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
 		
         ' This list is display only, and any selection is cleared at once.
-        If LST_Undefined.AFTList.Count > 0 Then LST_Undefined.SelectedIndex = -1
+        If LST_Undefined.RENVEVIAList.Count > 0 Then LST_Undefined.SelectedIndex = -1
 		
 	End Sub
 	

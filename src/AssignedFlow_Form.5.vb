@@ -83,8 +83,8 @@ Partial Friend Class AssignedFlow_Form
             ' ones are not added twice.
             .ClearAllDesignAlerts()
 
-            For Each iItem As RENVEVIAListItem In LST_DesignAlerts.CheckedItems
-                .AddDesignAlert(DirectCast(iItem, RENVEVIAListItem).Value, 2, objtypesEnum.objtypeJct)
+            For Each iItem As AFTListItem In LST_DesignAlerts.CheckedItems
+                .AddDesignAlert(DirectCast(iItem, AFTListItem).Value, 2, objtypesEnum.objtypeJct)
             Next
         End With
 

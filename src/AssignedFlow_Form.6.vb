@@ -374,8 +374,8 @@ Partial Friend Class AssignedFlow_Form
 			' Entry 2 is the undefined-operator placeholder, matched by both its text and its
 			' value of 2. It is dropped once another operator is chosen, so the list is one
 			' shorter from then on.
-			If CMB_EventOperator_FirstEvent.AFTList(2).Name = GetOperatorText(2) And CMB_EventOperator_FirstEvent.AFTList(2).Value = 2 Then
-				CMB_EventOperator_FirstEvent.AFTList.Remove(CMB_EventOperator_FirstEvent.AFTList(2))
+			If CMB_EventOperator_FirstEvent.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator_FirstEvent.RENVEVIAList(2).Value = 2 Then
+				CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList(2))
 				' Removing entry 2 shifts later entries down by one, so a selection at 3 becomes 2
 				' to stay on the same operator. The event raised by that change then sees index 2
 				' and removes nothing.
@@ -392,8 +392,8 @@ Partial Friend Class AssignedFlow_Form
 		If LoadFlag = True Then Exit Sub
 		If CMB_EventOperator_SecondEvent.SelectedIndex = 2 Then
 		Else
-			If CMB_EventOperator_SecondEvent.AFTList(2).Name = GetOperatorText(2) And CMB_EventOperator_SecondEvent.AFTList(2).Value = 2 Then
-				CMB_EventOperator_SecondEvent.AFTList.Remove(CMB_EventOperator_SecondEvent.AFTList(2))
+			If CMB_EventOperator_SecondEvent.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator_SecondEvent.RENVEVIAList(2).Value = 2 Then
+				CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList(2))
 				If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then
 					CMB_EventOperator_SecondEvent.SelectedIndex -= 1
 				End If

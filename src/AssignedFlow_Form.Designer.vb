@@ -46,9 +46,9 @@ Partial Class AssignedFlow_Form
         MyBase.Dispose(Disposing)
     End Sub
 
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
@@ -58,12 +58,12 @@ Partial Class AssignedFlow_Form
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents CMB_ElevationUnits As SelteVel
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_FlowTypeSlurry As AFTComboBox
-    Public WithEvents CMB_Fluid As AFTComboBox
+    Public WithEvents CMB_FlowTypeSlurry As RENVEVIAComboBox
+    Public WithEvents CMB_Fluid As RENVEVIAComboBox
     Public WithEvents CMB_TemperatureUnits As SelteVel
     Public WithEvents TXT_Temperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_Temperature As System.Windows.Forms.Label
@@ -79,7 +79,7 @@ Partial Class AssignedFlow_Form
     Public WithEvents OPT_Location_Outflow As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Type As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_FlowModel As AFTTabPage
+    Public WithEvents TAB_FlowModel As RENVEVIATabPage
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox

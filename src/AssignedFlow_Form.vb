@@ -24,7 +24,7 @@ Partial Friend Class AssignedFlow_Form
     Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TAB_DesignAlerts As AFTTabPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
@@ -42,16 +42,9 @@ Partial Friend Class AssignedFlow_Form
     Private HighlightOn As Integer 'Used to determine the state of the highlight icon
     Friend FormJctObj As JunctionCommon 'Specific object passed to this form
 
-    ''' <summary>
-    ''' Auto-implemented and Nothing until assigned. It is a separate holder from ToolTip1 and
-    ''' TTController, so a tip set through one of them does not appear through the others.
-    ''' </summary>
-    Private Property tt As System.Windows.Forms.ToolTip
-
     'Variable that denotes whether a combo box's index changed due to loading or due to user input
     ' True means the combo's index changed due to loading or due to reasons other than the user
     ' False means the combo's index changed due to user input
-    Private Property IsLoading As Boolean
 
     Private LoadFlag As Boolean 'Used to determine if the form load is being called as part of initialization or because the user selected a different pipe
     Private OriginalCustomData As String 'Used to store the original custom data

@@ -9,8 +9,6 @@ Partial Friend Class AssignedFlow_Form
 
     Implements Junction_Mod.iCommonJunctionTransientform
     Implements Junction_Mod.iCommonJunctionForm
-    Private Property tt As ToolTip
-    Private Property IsLoading As Boolean
     Private Sub FrmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Any exception while disposing controls is swallowed, so it never stops the form from
@@ -83,7 +81,7 @@ Partial Friend Class AssignedFlow_Form
         Else
             TAB_Sizing.TabVisible = False
         End If
-        CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, {50})
+        CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, {50})
 
         CMB_FlowTypeSlurry.Visible = False
 
@@ -174,7 +172,7 @@ Partial Friend Class AssignedFlow_Form
                         ' Event 0 is stored only in an event-started mode (AbsoluteTime 1 to 3).
                         ' Otherwise the stored event fields are left untouched.
                         If .AbsoluteTime >= 1 Then
-                            .EventParameter(EventIndex) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
+                            .EventParameter(EventIndex) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
                             ' Parameter 31 takes the multi-condition path. The operator becomes
                             ' the numeric part of the control's current ID after its first
                             ' character, and the locations and objects are fixed at 0/0 and -1/-1.
@@ -186,7 +184,7 @@ Partial Friend Class AssignedFlow_Form
                                 .EventSecondLocation(EventIndex) = -1
                                 .EventSecondObject(EventIndex) = -1
                             Else
-                                .EventOperator(EventIndex) = CMB_EventOperator_FirstEvent.AFTListSelectedValue
+                                .EventOperator(EventIndex) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
                                 ' An empty value is stored as 0 with units "None". Non-numeric
                                 ' text makes CSingle throw.
                                 If Not String.IsNullOrEmpty(TXT_EventValue_FirstEvent.Text) Then
@@ -198,10 +196,10 @@ Partial Friend Class AssignedFlow_Form
                                 End If
                                 ' A combo with no selection (index -1) keeps the previously stored
                                 ' location or object.
-                                If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(EventIndex) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
-                                If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(EventIndex) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
-                                If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(EventIndex) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
-                                If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(EventIndex) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
+                                If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(EventIndex) = CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(EventIndex) = CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(EventIndex) = CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(EventIndex) = CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
                             End If
 
                         End If
@@ -209,7 +207,7 @@ Partial Friend Class AssignedFlow_Form
                         ' Event 1 is stored only in the two dual-event modes (AbsoluteTime 2 or
                         ' 3). A single-event start leaves it as it was.
                         If .AbsoluteTime >= 2 Then
-                            .EventParameter(EventIndex) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
+                            .EventParameter(EventIndex) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
                             If .EventParameter(EventIndex) = 31 Then
                                 .EventOperator(EventIndex) = CInteger(CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1))
                                 .EventValueUnits(EventIndex) = "sec"
@@ -218,7 +216,7 @@ Partial Friend Class AssignedFlow_Form
                                 .EventSecondLocation(EventIndex) = -1
                                 .EventSecondObject(EventIndex) = -1
                             Else
-                                .EventOperator(EventIndex) = CMB_EventOperator_SecondEvent.AFTListSelectedValue
+                                .EventOperator(EventIndex) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
                                 If Not String.IsNullOrEmpty(TXT_EventValue_SecondEvent.Text) Then
                                     .EventValue(EventIndex) = CSingle(TXT_EventValue_SecondEvent.Text)
                                     .EventValueUnits(EventIndex) = CMB_EventValueUnits_SecondEvent.Text.Trim
@@ -226,10 +224,10 @@ Partial Friend Class AssignedFlow_Form
                                     .EventValue(EventIndex) = 0
                                     .EventValueUnits(EventIndex) = "None"
                                 End If
-                                If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(EventIndex) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
-                                If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(EventIndex) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
-                                If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(EventIndex) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
-                                If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(EventIndex) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
+                                If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(EventIndex) = CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(EventIndex) = CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(EventIndex) = CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(EventIndex) = CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
                             End If
 
                         End If
@@ -253,7 +251,7 @@ Partial Friend Class AssignedFlow_Form
 
     Private Sub CheckTransientOnTab()
 
-        Dim X As AFTTabPage
+        Dim X As RENVEVIATabPage
         X = TAB_Transient
         Dim RDSQuick As RawDataSet
         Dim GotTransient As Boolean
@@ -353,8 +351,8 @@ Partial Friend Class AssignedFlow_Form
                 .TextMatrix(0, 0) = "Data" & vbCrLf & "Point"
                 .TextMatrix(0, 1) = "Time" & vbCrLf & "(" & GetCustomDisplayUnit(24, ParameterData.PreferredUnits(24)) & ")"
                 If OPT_AbsoluteTransient_Absolute.Checked Then
-                    .TextMatrix(0, 2) = "Mass Flow" & vbCrLf & "(" & CMB_FlowUnits.AFTListSelectedNameDisplayText & ")"
-                    .TextMatrix(0, 3) = "Static Temperature" & vbCrLf & "(" & CMB_TemperatureUnits.AFTListSelectedNameDisplayText & ")"
+                    .TextMatrix(0, 2) = "Mass Flow" & vbCrLf & "(" & CMB_FlowUnits.RENVEVIAListSelectedNameDisplayText & ")"
+                    .TextMatrix(0, 3) = "Static Temperature" & vbCrLf & "(" & CMB_TemperatureUnits.RENVEVIAListSelectedNameDisplayText & ")"
                 Else
                     .TextMatrix(0, 2) = "% Flow of" & vbCrLf & "Steady State"
                     .TextMatrix(0, 3) = "% Temperature of" & vbCrLf & "Steady State"
@@ -484,7 +482,7 @@ Partial Friend Class AssignedFlow_Form
 
     Private Sub CheckOptionalDataOnTab()
 
-        Dim X As AFTTabPage
+        Dim X As RENVEVIATabPage
         X = TAB_Optional
         X.Text = TAB_Optional.Text.Trim
         ' Design factor is compared as text, so "1.0" differs from "1" and still sets the flag.

@@ -12,12 +12,12 @@ Partial Class AssignedPressure_Form
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIA.RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Public WithEvents FRM_FillingDrainingVentProperties As System.Windows.Forms.GroupBox
     Public WithEvents TXT_FillingDrainingGasCdA As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FillingDrainingGasCdAUnits As RENVEVIA.SelteVel
+    Public WithEvents CMB_FillingDrainingGasCdAUnits As SelteVel
     Public WithEvents TXT_FillingDrainingGasTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As RENVEVIA.SelteVel
+    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As SelteVel
 
 #Region " Windows Form Designer generated code "
 
@@ -52,13 +52,13 @@ Partial Class AssignedPressure_Form
         End Set
     End Property
 
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -128,13 +128,13 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIA.SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -144,13 +144,13 @@ Partial Class AssignedPressure_Form
     ''' Initial pressure and temperature controls are not on this form, so the units combos, labels,
     ''' text boxes and head/pressure options all return Nothing.
     ''' </summary>
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIA.SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return Nothing
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIA.SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return Nothing
         End Get
@@ -194,7 +194,7 @@ Partial Class AssignedPressure_Form
     ''' The interface's specifications tab maps to this form's notes tab. Code that hides, selects
     ''' or fills cTab_Specs acts on TAB_Notes.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As RENVEVIA.RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -308,7 +308,7 @@ Partial Class AssignedPressure_Form
     ''' The base-area type, user value, units and computed area are all absent here and return
     ''' Nothing.
     ''' </summary>
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return Nothing
         End Get
@@ -320,7 +320,7 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIA.SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return Nothing
         End Get
@@ -374,9 +374,9 @@ Partial Class AssignedPressure_Form
     ''' on it are not shown to the user and are gone on the next read, because that read returns a
     ''' different instance.
     ''' </summary>
-    Public ReadOnly Property cCMB_TransientModel() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
+    Public ReadOnly Property cCMB_TransientModel() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
         Get
-            Return New RENVEVIA.RENVEVIAComboBox
+            Return New RENVEVIAComboBox
         End Get
     End Property
 
@@ -440,7 +440,7 @@ Partial Class AssignedPressure_Form
     ''' shared code fill and read the event parameter, operator, value, units and object/location
     ''' choices without knowing this form's field names.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIA.RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -486,13 +486,13 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
+    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
         Get
             Return CMB_EventParameter_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
+    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
         Get
             Return CMB_EventOperator_FirstEvent
         End Get
@@ -504,31 +504,31 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As RENVEVIA.SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
         Get
             Return CMB_EventFirstObject_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
         Get
             Return CMB_EventFirstLocation_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
         Get
             Return CMB_EventSecondObject_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
         Get
             Return CMB_EventSecondLocation_FirstEvent
         End Get
@@ -539,7 +539,7 @@ Partial Class AssignedPressure_Form
     ''' The second-event members mirror the first-event ones, each returning the control with the
     ''' _SecondEvent suffix. An edit to one event's wiring should be matched in the other.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIA.RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -581,13 +581,13 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
+    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
         Get
             Return CMB_EventParameter_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
+    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
         Get
             Return CMB_EventOperator_SecondEvent
         End Get
@@ -599,13 +599,13 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As RENVEVIA.SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIA.RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
         Get
             Return CMB_EventFirstObject_SecondEvent
         End Get

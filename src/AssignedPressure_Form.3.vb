@@ -103,7 +103,7 @@ Partial Friend Class AssignedPressure_Form
                         ' fills the second. An event skipped here keeps its earlier settings.
                         If .AbsoluteTime >= PressJctEventTypeEnum.PressJctSingleEvent Then
 
-                            .EventParameter(TransientCount) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
+                            .EventParameter(TransientCount) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
 
                             ' Parameter 31 takes its operator from the multi-condition control
                             ' whose Tag must hold a TransEventMultiCondition_UC. The ID loses its
@@ -118,7 +118,7 @@ Partial Friend Class AssignedPressure_Form
                                 .EventSecondLocation(TransientCount) = -1
                                 .EventSecondObject(TransientCount) = -1
                             Else
-                                .EventOperator(TransientCount) = CMB_EventOperator_FirstEvent.AFTListSelectedValue
+                                .EventOperator(TransientCount) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
                                 ' A blank value stores 0 with units "None" rather than being
                                 ' parsed.
                                 If Not String.IsNullOrEmpty(TXT_EventValue_FirstEvent.Text) Then
@@ -131,10 +131,10 @@ Partial Friend Class AssignedPressure_Form
 
                                 ' A combo with no selection leaves the stored location or object
                                 ' unchanged.
-                                If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(TransientCount) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
-                                If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(TransientCount) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
-                                If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(TransientCount) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
-                                If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(TransientCount) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
+                                If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(TransientCount) = CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(TransientCount) = CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(TransientCount) = CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(TransientCount) = CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
                             End If
 
                         End If
@@ -143,7 +143,7 @@ Partial Friend Class AssignedPressure_Form
 
                         If .AbsoluteTime >= PressJctEventTypeEnum.PressJctDualCyclicEvent Then
 
-                            .EventParameter(TransientCount) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
+                            .EventParameter(TransientCount) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
 
                             If .EventParameter(TransientCount) = 31 Then
                                 .EventOperator(TransientCount) = CInteger(CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1), False)
@@ -153,7 +153,7 @@ Partial Friend Class AssignedPressure_Form
                                 .EventSecondLocation(TransientCount) = -1
                                 .EventSecondObject(TransientCount) = -1
                             Else
-                                .EventOperator(TransientCount) = CMB_EventOperator_SecondEvent.AFTListSelectedValue
+                                .EventOperator(TransientCount) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
                                 If Not String.IsNullOrEmpty(TXT_EventValue_SecondEvent.Text) Then
                                     .EventValue(TransientCount) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
                                     .EventValueUnits(TransientCount) = CMB_EventValueUnits_SecondEvent.Text.Trim()
@@ -162,10 +162,10 @@ Partial Friend Class AssignedPressure_Form
                                     .EventValueUnits(TransientCount) = "None"
                                 End If
 
-                                If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(TransientCount) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
-                                If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(TransientCount) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
-                                If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(TransientCount) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
-                                If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(TransientCount) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
+                                If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(TransientCount) = CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(TransientCount) = CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(TransientCount) = CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(TransientCount) = CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
                             End If
 
                         End If
@@ -462,12 +462,12 @@ Partial Friend Class AssignedPressure_Form
         ' Only the first entry, reading "Parent Junction Data", copies from the parent; any other
         ' entry copies from that junction, never from this one.
         If CMB_SameAs.Text = "Parent Junction Data" And (CMB_SameAs.SelectedIndex = 0) Then
-            JctIndex = CMB_SameAs.AFTListSelectedValue
+            JctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             PipeNumber = 0
             CopyParentData = True
             CopyOtherJct(JctIndex, PipeNumber, CopyParentData)
         Else
-            JctIndex = CMB_SameAs.AFTListSelectedValue
+            JctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             PipeNumber = JctObj(JctIndex).Number
             'make sure other junction doesn't equal same junction
             If JctIndex = CurrentJctIndex Then Exit Sub

@@ -238,7 +238,7 @@ Partial Friend Class AssignedPressure_Form
         With LST_Undefined
             ' Any selection is cleared as soon as it is made, so the list never keeps a selected
             ' item. An empty list is left alone.
-            If .AFTList.Count > 0 Then .SelectedIndex = -1
+            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
 
@@ -266,12 +266,12 @@ Partial Friend Class AssignedPressure_Form
 
         ' A cleared selection (index -1) loads nothing. The last argument is 0 for the first event
         ' and 1 for the second, matching UpdateTransGraph.
-        If CMB_EventParameter_FirstEvent.SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_FirstEvent.AFTListSelectedValue(), FRM_EventTab_FirstEvent, Me, 0)
+        If CMB_EventParameter_FirstEvent.SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue(), FRM_EventTab_FirstEvent, Me, 0)
 
     End Sub
     Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
 
-        If CMB_EventParameter_SecondEvent.SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_SecondEvent.AFTListSelectedValue(), FRM_EventTab_SecondEvent, Me, 1)
+        If CMB_EventParameter_SecondEvent.SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue(), FRM_EventTab_SecondEvent, Me, 1)
 
     End Sub
     Private Sub TAB_FirstEvent_Click(sender As Object, e As EventArgs) Handles TAB_Event_FirstEvent.Click

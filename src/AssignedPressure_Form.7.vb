@@ -317,7 +317,7 @@ jump:
             ' / 2 = Top + 2.
             Dim top As Integer = e.Bounds.Top + ((e.Bounds.Height - grdIcon.Height) / 2)
             Dim iconDrawLocation = New Rectangle(left, top, grdIcon.Width, grdIcon.Height)
-            e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, iconDrawLocation)
+            e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconDrawLocation)
         End If
     End Sub
 

@@ -13,17 +13,17 @@ Partial Friend Class AssignedPressure_Form
 	''' These properties hand the designer controls to shared junction code through the transient
 	''' interface, so that code can fill and read the grids without knowing this form.
 	''' </summary>
-	Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
+	Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
 		Get
 			cCMB_EventFirstLocation_SecondEvent = CMB_EventFirstLocation_SecondEvent
 		End Get
 	End Property
-    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
         Get
             cCMB_EventSecondObject_SecondEvent = CMB_EventSecondObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
         Get
             cCMB_EventSecondLocation_SecondEvent = CMB_EventSecondLocation_SecondEvent
         End Get
@@ -38,7 +38,7 @@ Partial Friend Class AssignedPressure_Form
             cOPT_AbsoluteTransient_Relative = OPT_AbsoluteTransient_Relative
         End Get
     End Property
-    Public ReadOnly Property cTAB_TransientData_FirstTransient() As AFTTabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             cTAB_TransientData_FirstTransient = TAB_TransientData_FirstTransient
         End Get
@@ -68,7 +68,7 @@ Partial Friend Class AssignedPressure_Form
             cCHK_RepeatTransient_FirstTransient = CHK_RepeatTransient_FirstTransient
         End Get
     End Property
-    Public ReadOnly Property cTAB_TransientData_SecondTransient() As AFTTabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             cTAB_TransientData_SecondTransient = TAB_TransientData_SecondTransient
         End Get
@@ -114,10 +114,10 @@ Partial Friend Class AssignedPressure_Form
             Return New RadioButton()
         End Get
     End Property
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As AFTTabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
             'This is not applicable to the pressure assigned component.
-            Return New AFTTabPage()
+            Return New RENVEVIATabPage()
         End Get
     End Property
     Public ReadOnly Property cFRM_FailureTransientTab_ClosingTransient() As System.Windows.Forms.Panel Implements Junction_Mod.iCommonJunctionTransientform.cFRM_FailureTransientTab_ClosingTransient
@@ -144,10 +144,10 @@ Partial Friend Class AssignedPressure_Form
             Return New Button()
         End Get
     End Property
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As AFTTabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
             'This is not applicable to the pressure assigned component.
-            Return New AFTTabPage()
+            Return New RENVEVIATabPage()
         End Get
     End Property
     Public ReadOnly Property cFRM_FailureTransientTab_OpeningTransient() As System.Windows.Forms.Panel Implements Junction_Mod.iCommonJunctionTransientform.cFRM_FailureTransientTab_OpeningTransient
@@ -253,7 +253,7 @@ Partial Friend Class AssignedPressure_Form
 
 		Dim X As Integer
         ' Sets a tab stop at 50 so the cost list lines up in columns.
-        X = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
+        X = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
 
 		TAB_Event_FirstEvent.Image = My.Resources.aft16_Flag_Blue
         TAB_Event_SecondEvent.Image = My.Resources.aft16_Flag_Green
@@ -393,11 +393,11 @@ Partial Friend Class AssignedPressure_Form
                 .set_TextMatrix(0, 1, "Time" & vbCrLf & "(" & GetCustomDisplayUnit(EngUnits.UnitType.cTimeUnits, ComponentData.ParameterData.PreferredUnits(UnitTypes.cTimeUnits)) & ")")
                 If OPT_AbsoluteTransient_Absolute.Checked Then
                     If OPT_Stagnation_Stagnation.Checked Then
-                        .set_TextMatrix(0, 2, "Stag. Press." & vbCrLf & "(" & CMB_PressureUnits.AFTListSelectedNameDisplayText & ")")
+                        .set_TextMatrix(0, 2, "Stag. Press." & vbCrLf & "(" & CMB_PressureUnits.RENVEVIAListSelectedNameDisplayText & ")")
                     Else
-                        .set_TextMatrix(0, 2, "Static Press." & vbCrLf & "(" & CMB_PressureUnits.AFTListSelectedNameDisplayText & ")")
+                        .set_TextMatrix(0, 2, "Static Press." & vbCrLf & "(" & CMB_PressureUnits.RENVEVIAListSelectedNameDisplayText & ")")
                     End If
-                    .set_TextMatrix(0, 3, If(OPT_Stagnation_Stagnation.Checked, "Stag.", "Static") & " Temperature" & vbCrLf & "(" & CMB_TemperatureUnits.AFTListSelectedNameDisplayText & ")")
+                    .set_TextMatrix(0, 3, If(OPT_Stagnation_Stagnation.Checked, "Stag.", "Static") & " Temperature" & vbCrLf & "(" & CMB_TemperatureUnits.RENVEVIAListSelectedNameDisplayText & ")")
                 Else
                     .set_TextMatrix(0, 2, "% Pressure of" & vbCrLf & "Steady State")
                     .set_TextMatrix(0, 3, "% Temperature of" & vbCrLf & "Steady State")

@@ -32,8 +32,8 @@ Partial Friend Class AssignedPressure_Form
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BTN_EditTransGrid_FirstTransient As CodeBase.RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditTransGrid_SecondTransient As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTransGrid_FirstTransient As CodeBase.AFTButtonSplit
+    Friend WithEvents BTN_EditTransGrid_SecondTransient As CodeBase.AFTButtonSplit
     Friend WithEvents FRM_PressureType As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_HeatType As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_HeatType_Enthalpy As System.Windows.Forms.RadioButton

@@ -31,7 +31,7 @@ Friend Class AutoSave
 
                 ' An untitled project is never auto-saved, but the counter still resets.
                 ' AutoSaveStarted is left True, so later ticks skip saving until it is cleared.
-                If ToUpperRENVEVIA(ProjectName).Trim = "UNTITLED" Then GoTo ResetCounter
+                If ToUpperAFT(ProjectName).Trim = "UNTITLED" Then GoTo ResetCounter
                 FORMMDI.AutoSaveThreadInProgress = True
                 CloseMSOutputFiles()
                 TransOutFile.CloseFile(False)

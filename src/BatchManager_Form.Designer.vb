@@ -84,7 +84,7 @@ Partial Class BatchManager_Form
         Me.chk_MultiScenario = New System.Windows.Forms.CheckBox()
         Me.LBL_Reorder = New System.Windows.Forms.Label()
         Me.cmb_MultiScenario = New RENVEVIAComboBox()
-        Me.FRM_ExcelExport = New RENVEVIACheckedGroupBox()
+        Me.FRM_ExcelExport = New AFTCheckedGroupBox()
         Me.CHK_ExportOnly = New System.Windows.Forms.CheckBox()
         Me.LBL_ExcelMemoryNote = New System.Windows.Forms.Label()
         Me.OPT_ExcelExportSeparateWorkbooks = New System.Windows.Forms.RadioButton()
@@ -121,7 +121,7 @@ Partial Class BatchManager_Form
         Me.BTN_ClearList.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_ClearList.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ClearList.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ClearList.Image = My.Resources.Resources.renvevia16_Eraser
+        Me.BTN_ClearList.Image = My.Resources.Resources.aft16_Eraser
         Me.BTN_ClearList.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_ClearList.Location = New System.Drawing.Point(375, 68)
         Me.BTN_ClearList.Name = "BTN_ClearList"
@@ -139,7 +139,7 @@ Partial Class BatchManager_Form
         Me.BTN_SaveListFile.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_SaveListFile.Enabled = False
         Me.BTN_SaveListFile.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_SaveListFile.Image = My.Resources.Resources.renvevia16_Save_Tick
+        Me.BTN_SaveListFile.Image = My.Resources.Resources.aft16_Save_Tick
         Me.BTN_SaveListFile.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_SaveListFile.Location = New System.Drawing.Point(266, 68)
         Me.BTN_SaveListFile.Name = "BTN_SaveListFile"
@@ -172,7 +172,7 @@ Partial Class BatchManager_Form
         Me.BTN_Remove.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Remove.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Remove.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Remove.Image = My.Resources.Resources.renvevia16_Delete
+        Me.BTN_Remove.Image = My.Resources.Resources.aft16_Delete
         Me.BTN_Remove.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_Remove.Location = New System.Drawing.Point(483, 68)
         Me.BTN_Remove.Name = "BTN_Remove"
@@ -219,7 +219,7 @@ Partial Class BatchManager_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(405, 536)
         Me.BTN_Help.Name = "BTN_Help"
@@ -372,7 +372,7 @@ Partial Class BatchManager_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(501, 536)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -387,7 +387,7 @@ Partial Class BatchManager_Form
         Me.BTN_Start.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Start.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Start.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Start.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_Start.Image = My.Resources.Resources.aft16_check
         Me.BTN_Start.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Start.Location = New System.Drawing.Point(308, 536)
         Me.BTN_Start.Name = "BTN_Start"
@@ -793,8 +793,8 @@ Partial Class BatchManager_Form
         '
         'FRM_ExcelExport
         '
-        Me.FRM_ExcelExport.RENVEVIALineColor = System.Drawing.Color.LightGray
-        Me.FRM_ExcelExport.RENVEVIAText = "Save Using Excel Export Manager"
+        Me.FRM_ExcelExport.AFTLineColor = System.Drawing.Color.LightGray
+        Me.FRM_ExcelExport.AFTText = "Save Using Excel Export Manager"
         Me.FRM_ExcelExport.Controls.Add(Me.CHK_ExportOnly)
         Me.FRM_ExcelExport.Controls.Add(Me.LBL_ExcelMemoryNote)
         Me.FRM_ExcelExport.Controls.Add(Me.OPT_ExcelExportSeparateWorkbooks)
@@ -1204,7 +1204,7 @@ Partial Class BatchManager_Form
     Friend WithEvents LBL_ValveNumber_4 As System.Windows.Forms.Label
     Friend WithEvents LBL_ValveNumber_5 As System.Windows.Forms.Label
     Friend WithEvents LBL_ValveNumber_6 As System.Windows.Forms.Label
-    Friend WithEvents FRM_ExcelExport As RENVEVIACheckedGroupBox
+    Friend WithEvents FRM_ExcelExport As AFTCheckedGroupBox
     Public WithEvents LBL_ExcelMemoryNote As System.Windows.Forms.Label
     Public WithEvents OPT_ExcelExportSeparateWorkbooks As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ExcelExportSeparateSheets As System.Windows.Forms.RadioButton

@@ -444,7 +444,7 @@ Friend Class BatchManager_Form
         If GlobalDeclarations.BatchRunTypeSelected = BatchRunTypeEnum.SelectedScenarios Then
             ' Excel export applies only to the Scenarios mode. Every other mode forces the export
             ' mode to None and turns export-only off.
-            If FRM_ExcelExport.RENVEVIAChecked Then
+            If FRM_ExcelExport.AFTChecked Then
                 ' clear out the excel export tasks (errors and pending tasks might stay in the manager)
                 GlobalDeclarations.ExcelExportMgr.ClearAllErrorsAndCompletedTasks()
 
@@ -509,7 +509,7 @@ Friend Class BatchManager_Form
             RunBatch()
             SilentBatchRun = False
 
-            If FRM_ExcelExport.RENVEVIAChecked Then
+            If FRM_ExcelExport.AFTChecked Then
                 GlobalDeclarations.ExcelExportMgr.FinalizeBatchRun()
             End If
 
@@ -517,7 +517,7 @@ Friend Class BatchManager_Form
                 GlobalDeclarations.BatchRunTypeSelected = BatchRunTypeEnum.AutomaticVariation Then
 
                 FormGlobalMesssage = New Cancel_Form
-                FormGlobalMesssage.ShowGenericMessage(RENVEVIAAppName, "Reloading ORIGINAL scenario. Please wait.")
+                FormGlobalMesssage.ShowGenericMessage(AFTAppName, "Reloading ORIGINAL scenario. Please wait.")
                 FormGlobalMesssage.Show()
                 ' This lets the wait message paint before the scenario load blocks the UI thread.
                 System.Windows.Forms.Application.DoEvents()
@@ -645,12 +645,12 @@ Friend Class BatchManager_Form
         'Excel export settings
         Select Case GlobalDeclarations.ExcelExportMgr.BatchExportMode
             Case ExcelExportMgr.BatchExportEnum.None
-                FRM_ExcelExport.RENVEVIACheckAndInitialize = False
+                FRM_ExcelExport.AFTCheckAndInitialize = False
             Case ExcelExportMgr.BatchExportEnum.Sheets
-                FRM_ExcelExport.RENVEVIACheckAndInitialize = True
+                FRM_ExcelExport.AFTCheckAndInitialize = True
                 OPT_ExcelExportSeparateSheets.Checked = True
             Case ExcelExportMgr.BatchExportEnum.Workbooks
-                FRM_ExcelExport.RENVEVIACheckAndInitialize = True
+                FRM_ExcelExport.AFTCheckAndInitialize = True
                 OPT_ExcelExportSeparateWorkbooks.Checked = True
         End Select
 
@@ -1156,7 +1156,7 @@ UpdateError:
     '---------------------------------------------------------------------------------------
     Private Sub FRM_ExcelExport_CheckedChanged() Handles FRM_ExcelExport.CheckedChanged
         '---------------------------------------------------------------------------------------
-        If FRM_ExcelExport.RENVEVIAChecked Then
+        If FRM_ExcelExport.AFTChecked Then
             ' Turning export on with neither option chosen defaults to separate sheets, so a mode
             ' is always picked.
             If Not OPT_ExcelExportSeparateSheets.Checked And Not OPT_ExcelExportSeparateWorkbooks.Checked Then
@@ -1179,7 +1179,7 @@ UpdateError:
             If .SelectedIndices.Count <> 1 Then Exit Sub
             If LST_Files.SelectedIndices.Contains(0) Then Exit Sub
             ' The item and its index are captured before RemoveAt changes the selection.
-            Dim ForceSet As RENVEVIAListItem = CType(.SelectedItem(), RENVEVIAListItem)
+            Dim ForceSet As AFTListItem = CType(.SelectedItem(), AFTListItem)
             Dim index As Integer = .SelectedIndex
 
             .RENVEVIAList.RemoveAt(.SelectedIndex)
@@ -1206,7 +1206,7 @@ UpdateError:
             If LST_Files.SelectedIndices.Contains(.Items.Count - 1) Then Exit Sub
 
             'move the entries
-            Dim ForceSet As RENVEVIAListItem = CType(.SelectedItem(), RENVEVIAListItem)
+            Dim ForceSet As AFTListItem = CType(.SelectedItem(), AFTListItem)
             Dim index As Integer = .SelectedIndex
 
             ' The item and its index were captured above, because RemoveAt clears the selection.

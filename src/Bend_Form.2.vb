@@ -8,7 +8,7 @@ Partial Friend Class Bend_Form
     Inherits System.Windows.Forms.Form
     Implements Junction_Mod.iCommonJunctionForm, Junction_Mod.iSpecWinOptimization
 
-    Public WithEvents CMB_3K As AFTComboBox
+    Public WithEvents CMB_3K As RENVEVIAComboBox
     Public WithEvents OPT_Type_3K As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Loss3 As System.Windows.Forms.TextBox
     Public WithEvents LBL_Loss3 As System.Windows.Forms.Label
@@ -24,10 +24,10 @@ Partial Friend Class Bend_Form
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
 
     Public WithEvents BTN_EquivalentLengthInfo As Button
-    Public WithEvents CMB_EquivalentLength As AFTComboBox
+    Public WithEvents CMB_EquivalentLength As RENVEVIAComboBox
     Public WithEvents CMB_EquivLengthUnits As SelteVel
 
     Private Property IsLoadingUnits As Boolean
@@ -58,13 +58,13 @@ Partial Friend Class Bend_Form
         End Set
     End Property
 
-    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -133,7 +133,7 @@ Partial Friend Class Bend_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -181,7 +181,7 @@ Partial Friend Class Bend_Form
         End Get
     End Property
 
-    Public ReadOnly Property cTab_Specs() As AFTTabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
         Get
             ' The interface's Specs tab maps to TAB_Notes on this form.
             Return TAB_Notes
@@ -282,7 +282,7 @@ Partial Friend Class Bend_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return CMB_BaseAreaType
         End Get
@@ -490,7 +490,7 @@ Partial Friend Class Bend_Form
 
         Dim i As Integer
         ' Sets one tab stop at 50 in the costs list so its columns line up.
-        i = CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
+        i = CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
 
         Me.TAB_Specs.SelectedIndex = 0
 

@@ -360,13 +360,13 @@ Partial Friend Class Bend_Form
             Exit Sub
 
         ElseIf SameAsString = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             OtherJctTag = 0
             CopyParentData = True
             CopyOtherJct(OtherJctIndex, OtherJctTag, CopyParentData)
 
         Else
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             OtherJctTag = JctObj(OtherJctIndex).Number
             ' The tag is read before this check, so the index must be valid even when it is the
             ' current junction.

@@ -64,7 +64,7 @@ Partial Class Bend_Form
 		Me.LBL_EquivLength_Note = New System.Windows.Forms.Label
 		Me.TAB_Curve = New CodeBase.RENVEVIATab
 		Me.TAB_CurveTab = New CodeBase.RENVEVIATabPage
-		Me.BTN_EditLossGrid = New CodeBase.RENVEVIAButtonSplit
+		Me.BTN_EditLossGrid = New CodeBase.AFTButtonSplit
 		Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
 		Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
 		Me.mClear = New System.Windows.Forms.ToolStripMenuItem
@@ -344,7 +344,7 @@ Partial Class Bend_Form
 		Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+		Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
 		Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Jump.Location = New System.Drawing.Point(633, 65)
 		Me.BTN_Jump.Name = "BTN_Jump"
@@ -359,7 +359,7 @@ Partial Class Bend_Form
 		Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(633, 9)
 		Me.BTN_OK.Name = "BTN_OK"
@@ -375,7 +375,7 @@ Partial Class Bend_Form
 		Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(633, 37)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -390,7 +390,7 @@ Partial Class Bend_Form
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(633, 93)
 		Me.BTN_Help.Name = "BTN_Help"
@@ -1015,7 +1015,7 @@ Partial Class Bend_Form
 		'BTN_EditLossGrid
 		'
 		Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
-		Me.BTN_EditLossGrid.Image = My.Resources.Resources.renvevia16_Datasheet_Edit
+		Me.BTN_EditLossGrid.Image = My.Resources.Resources.aft16_Datasheet_Edit
 		Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_EditLossGrid.Location = New System.Drawing.Point(172, 183)
 		Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"
@@ -1034,14 +1034,14 @@ Partial Class Bend_Form
 		'
 		'mPaste
 		'
-		Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+		Me.mPaste.Image = My.Resources.Resources.aft16_Paste
 		Me.mPaste.Name = "mPaste"
 		Me.mPaste.Size = New System.Drawing.Size(171, 22)
 		Me.mPaste.Text = "&Paste"
 		'
 		'mClear
 		'
-		Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+		Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
 		Me.mClear.Name = "mClear"
 		Me.mClear.Size = New System.Drawing.Size(171, 22)
 		Me.mClear.Text = "Clear All Data"
@@ -1054,7 +1054,7 @@ Partial Class Bend_Form
 		'
 		'mCopy
 		'
-		Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+		Me.mCopy.Image = My.Resources.Resources.aft16_Copy
 		Me.mCopy.Name = "mCopy"
 		Me.mCopy.Size = New System.Drawing.Size(171, 22)
 		Me.mCopy.Text = "C&opy to Clipboard"

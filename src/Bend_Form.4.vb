@@ -66,7 +66,7 @@ Partial Class Bend_Form
 					TXT_Loss.BackColor = SystemColors.Control
 				End If
 				If OPT_Type_3K.Checked Then
-					If CMB_3K.AFTListSelectedValue = 16 Then
+					If CMB_3K.RENVEVIAListSelectedValue = 16 Then
 						TXT_Loss.BackColor = EditBackColor
 						TXT_Loss2.BackColor = EditBackColor
 						TXT_Loss3.BackColor = EditBackColor
@@ -76,7 +76,7 @@ Partial Class Bend_Form
 						TXT_Loss3.BackColor = SystemColors.Control
 					End If
 				ElseIf OPT_Type_EquivLength.Checked Then
-					If CMB_EquivalentLength.AFTListSelectedValue = 3 Then
+					If CMB_EquivalentLength.RENVEVIAListSelectedValue = 3 Then
 						TXT_Loss.BackColor = EditBackColor
 						TXT_Loss2.BackColor = SystemColors.Control
 					Else
@@ -85,7 +85,7 @@ Partial Class Bend_Form
 					End If
 				End If
 
-				Select Case CMB_BaseAreaType.AFTListSelectedValue
+				Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
 					Case 2, 3
 						TXT_UserBaseArea.BackColor = EditBackColor
 				End Select
@@ -125,7 +125,7 @@ Partial Class Bend_Form
 			' colours override the defaults set just above. Only 3K type 16 makes all three loss
 			' boxes editable, and equivalent-length type 3 makes only the first one editable.
 			If OPT_Type_3K.Checked Then
-				If CMB_3K.AFTListSelectedValue = 16 Then
+				If CMB_3K.RENVEVIAListSelectedValue = 16 Then
 					TXT_Loss.BackColor = EditBackColor
 					TXT_Loss2.BackColor = EditBackColor
 					TXT_Loss3.BackColor = EditBackColor
@@ -137,7 +137,7 @@ Partial Class Bend_Form
 					End If
 				End If
 			ElseIf OPT_Type_EquivLength.Checked Then
-				If CMB_EquivalentLength.AFTListSelectedValue = 3 Then
+				If CMB_EquivalentLength.RENVEVIAListSelectedValue = 3 Then
 					TXT_Loss.BackColor = EditBackColor
 					TXT_Loss2.BackColor = SystemColors.Control
 				Else
@@ -261,10 +261,10 @@ Partial Class Bend_Form
 					OPT_Type_User.Checked = True
 				Case JctModelTypeElbowEnum.JctModelDarby3KElbow
 					OPT_Type_3K.Checked = True
-					CMB_3K.SelectedIndex = CMB_3K.AFTListGetIndex(.Darby3KLossType)
+					CMB_3K.SelectedIndex = CMB_3K.RENVEVIAListGetIndex(.Darby3KLossType)
 				Case JctModelTypeElbowEnum.JctModelEquivLengthElbow
 					OPT_Type_EquivLength.Checked = True
-					CMB_EquivalentLength.SelectedIndex = CMB_EquivalentLength.AFTListGetIndex(.EquivLengthLossType)
+					CMB_EquivalentLength.SelectedIndex = CMB_EquivalentLength.RENVEVIAListGetIndex(.EquivLengthLossType)
 					CMB_EquivLengthUnits.SelectedIndex = Find_ComboBox_ListIndex(CMB_EquivLengthUnits, .EquivLengthUnits, False, False)
 			End Select
 
@@ -355,7 +355,7 @@ Partial Class Bend_Form
 				FlagFound = Change_ComboBox_ListIndex(CMB_MultiplierDiameterUnits, .XUnits, False, False, False)
 			End With
 
-			CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
+			CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
 			' Types 2 and 3 carry a user area, the same two types the F2 handler highlights. The
 			' value is shown only if its units are found in the combo.
 			If .BaseAreaType >= 2 Then
@@ -392,9 +392,9 @@ Partial Class Bend_Form
 						LST_Constraints.SetItemChecked(ControlIndex, True)
 					End If
 				Next Row
-				BTN_SelectConstraint_All.Enabled = LST_Constraints.AFTList.Count > 0
-				BTN_SelectConstraint_None.Enabled = LST_Constraints.AFTList.Count > 0
-				BTN_SelectConstraint_Invert.Enabled = LST_Constraints.AFTList.Count > 0
+				BTN_SelectConstraint_All.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+				BTN_SelectConstraint_None.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+				BTN_SelectConstraint_Invert.Enabled = LST_Constraints.RENVEVIAList.Count > 0
 			End If
 
 			ClearOptions(FRM_Sizing)
@@ -525,7 +525,7 @@ Partial Class Bend_Form
 		If ParentArrayIndex > 0 Then
 			' The parent option goes at the top with its array index as item data. SelectedIndex
 			' -1 leaves nothing preselected.
-			CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ParentArrayIndex)
+			CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ParentArrayIndex)
 			CMB_SameAs.SelectedIndex = -1
 		End If
 

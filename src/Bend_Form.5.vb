@@ -72,7 +72,7 @@ Partial Friend Class Bend_Form
             ' junction.
             .EquivLengthUnits = "None"
             If .ElbowType = bendTypeEnum.bendTypeDarby3K Then
-                .Darby3KLossType = CMB_3K.AFTListSelectedValue()
+                .Darby3KLossType = CMB_3K.RENVEVIAListSelectedValue()
 
                 ' The three user 3-K coefficients are kept only for the user K-total loss type.
                 ' For any other 3-K type all three become -1, even if the boxes still hold text.
@@ -96,7 +96,7 @@ Partial Friend Class Bend_Form
             Else
 
                 If .ElbowType = bendTypeEnum.bendTypeEquivLength Then
-                    .EquivLengthLossType = CMB_EquivalentLength.AFTListSelectedValue()
+                    .EquivLengthLossType = CMB_EquivalentLength.RENVEVIAListSelectedValue()
                     If CMB_EquivLengthUnits.SelectedIndex <> -1 Then
                         .EquivLengthUnits = CMB_EquivLengthUnits.Text
                     Else
@@ -136,7 +136,7 @@ Partial Friend Class Bend_Form
             'Base area
             .BaseAreaUnits = "None" 'clear units unless needed with value
 
-            .BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue()
+            .BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue()
             ' No selection comes back negative and is treated as type 0.
             If .BaseAreaType < 0 Then .BaseAreaType = 0 'if uninitialized
 
@@ -306,7 +306,7 @@ Partial Friend Class Bend_Form
                 ' Types 0, 1, 4 and 5 clear and disable the user entry. Type 2 loads area units
                 ' and type 3 loads diameter units. Both are stored with their value because the
                 ' transfer keeps anything from type 2 up.
-                Select Case CMB_BaseAreaType.AFTListSelectedValue()
+                Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue()
                     Case 0, 1, 4, 5 'disable base area textbox
                         CMB_UserBaseAreaUnits.BindStart()
                         TXT_UserBaseArea.Text = ""
@@ -355,7 +355,7 @@ Partial Friend Class Bend_Form
     End Sub
     'puts a star next to the tab header if optional data is entered
     Private Sub CheckOptionalDataOnTab()
-        Dim TabStar As AFTTabPage = TAB_Optional
+        Dim TabStar As RENVEVIATabPage = TAB_Optional
 
         TabStar.Text = TAB_Optional.Text.Trim()
 
@@ -374,7 +374,7 @@ Partial Friend Class Bend_Form
     Private Sub LST_Undefined_SelectedIndexChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
             ' The list cannot be selected: any selection is undone while it has items.
-            If .AFTList.Count > 0 Then .SelectedIndex = -1
+            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
 

@@ -264,7 +264,7 @@ Partial Friend Class Bend_Form
     End Sub
     Private Sub LST_DesignAlerts_ItemCheck(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
         If eventArgs.Index < 0 Then Exit Sub
-        Dim setID As Integer = CType(LST_DesignAlerts.Items(eventArgs.Index), RENVEVIAListItem).Value
+        Dim setID As Integer = CType(LST_DesignAlerts.Items(eventArgs.Index), AFTListItem).Value
         Dim daIndex As Integer
         ' ItemCheck fires before the list's check state changes, so the new state comes from
         ' NewValue. Any value other than Unchecked (0) counts as in use.

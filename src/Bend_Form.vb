@@ -22,7 +22,7 @@ Partial Friend Class Bend_Form
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
     Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
-    Friend WithEvents BTN_EditLossGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
     Friend WithEvents LBL_LayersInfoHelp As System.Windows.Forms.LinkLabel
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     ''' <summary>

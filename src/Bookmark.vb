@@ -227,7 +227,7 @@ NextBookmark:
         Loop
 
     End Sub
-    Friend Sub FillBookmarkList(ByRef LocalList As AFTListBox)
+    Friend Sub FillBookmarkList(ByRef LocalList As RENVEVIAListBox)
 
         '******************************************************************************************************
         '* Name:Sub FillBookmarkList
@@ -256,12 +256,12 @@ NextBookmark:
                             ' The item data is the bookmark's own index, not its row in the list.
                             ' Bookmarks whose objects are not in the current scenario are left
                             ' out, so rows and indexes can differ.
-                            .AFTListAdd(("J" & CommonStrings.ToSTR(mvarBookmarkTag(Index)) & Chr(9) & JctObj(ObjIndex).Name), Index)
+                            .RENVEVIAListAdd(("J" & CommonStrings.ToSTR(mvarBookmarkTag(Index)) & Chr(9) & JctObj(ObjIndex).Name), Index)
                         End If
                     Case ObjTypeEnum.PipeTag
                         If PipeTagRegister.IsTagInCurrentScenario(mvarBookmarkTag(Index)) Then
                             ObjIndex = PipeIndexFromTag(mvarBookmarkTag(Index))
-                            .AFTListAdd(("P" & CommonStrings.ToSTR(mvarBookmarkTag(Index)) & Chr(9) & PipeObj(ObjIndex).Name), Index)
+                            .RENVEVIAListAdd(("P" & CommonStrings.ToSTR(mvarBookmarkTag(Index)) & Chr(9) & PipeObj(ObjIndex).Name), Index)
                         End If
 
                 End Select

@@ -5,45 +5,45 @@ Partial Class Branch_Form
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualCyclic As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
     Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
-    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As AFTTabPage
-    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
+    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_SecondEvent As AFTTabPage
-    Public WithEvents TAB_Event As AFTTab
+    Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
+    Public WithEvents TAB_Event As RENVEVIATab
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As AFTTabPage
+    Public WithEvents TAB_Transient As RENVEVIATabPage
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
-    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents CMB_IconSize As RENVEVIAComboBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label

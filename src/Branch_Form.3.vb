@@ -5,7 +5,7 @@ Partial Friend Class Branch_Form
 
 #Region " Functions, Subs, etc "
 	Private Sub ArrangeForm()
-		Dim AFTListBoxTMP As AFTListBox
+		Dim AFTListBoxTMP As RENVEVIAListBox
 		Dim TempValue As Integer
 
 		With Me
@@ -69,7 +69,7 @@ Partial Friend Class Branch_Form
 				TAB_Sizing.TabVisible = False
 			End If
 			AFTListBoxTMP = LST_CostsInfo
-			TempValue = CommonControls.SetTabStopsInAFTListBox(AFTListBoxTMP, New Integer() {50})
+			TempValue = CommonControls.SetTabStopsInRENVEVIAListBox(AFTListBoxTMP, New Integer() {50})
 			LST_CostsInfo = AFTListBoxTMP
 
 			' At complexity level 100 or above, flow, alerts, sizing, transient and initial
@@ -360,7 +360,7 @@ Partial Friend Class Branch_Form
 				If (z = 0 And (.AbsoluteTime >= 1)) Or (z = 1 And (.AbsoluteTime >= 2)) Then
 					Select Case z
 						Case 0		 'Store Event Condition and Value Data in NumericArray
-							.EventParameter(z) = Me.CMB_EventParameter_FirstEvent.AFTListSelectedValue()
+							.EventParameter(z) = Me.CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue()
 
 							If .EventParameter(z) = 31 Then
 								' For parameter 31 the operator is the multi-condition control's
@@ -375,7 +375,7 @@ Partial Friend Class Branch_Form
 								.EventSecondLocation(z) = -1
 								.EventSecondObject(z) = -1
 							Else
-								.EventOperator(z) = Me.CMB_EventOperator_FirstEvent.AFTListSelectedValue()
+								.EventOperator(z) = Me.CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue()
 								' An empty value box stores 0 with units "None", so the event
 								' never carries a value without units.
 								If Not (Me.TXT_EventValue_FirstEvent.Text = "") Then
@@ -387,14 +387,14 @@ Partial Friend Class Branch_Form
 								End If
 								' A combo with no selection leaves that location or object field
 								' unchanged rather than clearing it.
-								If Not (Me.CMB_EventFirstLocation_FirstEvent.SelectedIndex < 0) Then .EventFirstLocation(z) = Me.CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue()
-								If Not (Me.CMB_EventFirstObject_FirstEvent.SelectedIndex < 0) Then .EventFirstObject(z) = Me.CMB_EventFirstObject_FirstEvent.AFTListSelectedValue()
-								If Not (Me.CMB_EventSecondLocation_FirstEvent.SelectedIndex < 0) Then .EventSecondLocation(z) = Me.CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue()
-								If Not (Me.CMB_EventSecondObject_FirstEvent.SelectedIndex < 0) Then .EventSecondObject(z) = Me.CMB_EventSecondObject_FirstEvent.AFTListSelectedValue()
+								If Not (Me.CMB_EventFirstLocation_FirstEvent.SelectedIndex < 0) Then .EventFirstLocation(z) = Me.CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue()
+								If Not (Me.CMB_EventFirstObject_FirstEvent.SelectedIndex < 0) Then .EventFirstObject(z) = Me.CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue()
+								If Not (Me.CMB_EventSecondLocation_FirstEvent.SelectedIndex < 0) Then .EventSecondLocation(z) = Me.CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue()
+								If Not (Me.CMB_EventSecondObject_FirstEvent.SelectedIndex < 0) Then .EventSecondObject(z) = Me.CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue()
 							End If
 
 						Case 1		 'Store Event Condition and Value Data in NumericArray
-							.EventParameter(z) = Me.CMB_EventParameter_SecondEvent.AFTListSelectedValue()
+							.EventParameter(z) = Me.CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue()
 
 							If .EventParameter(z) = 31 Then
 								.EventOperator(z) = CInteger(CType(Me.FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1), False)
@@ -405,7 +405,7 @@ Partial Friend Class Branch_Form
 								.EventSecondLocation(z) = -1
 								.EventSecondObject(z) = -1
 							Else
-								.EventOperator(z) = Me.CMB_EventOperator_SecondEvent.AFTListSelectedValue()
+								.EventOperator(z) = Me.CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue()
 								If Not (Me.TXT_EventValue_SecondEvent.Text = "") Then
 									.EventValue(z) = CSingle(Me.TXT_EventValue_SecondEvent.Text, False, False)
 									.EventValueUnits(z) = Me.CMB_EventValueUnits_SecondEvent.Text.Trim()
@@ -414,10 +414,10 @@ Partial Friend Class Branch_Form
 									.EventValueUnits(z) = "None"
 								End If
 
-								If Not (Me.CMB_EventFirstLocation_SecondEvent.SelectedIndex < 0) Then .EventFirstLocation(z) = Me.CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue()
-								If Not (Me.CMB_EventFirstObject_SecondEvent.SelectedIndex < 0) Then .EventFirstObject(z) = Me.CMB_EventFirstObject_SecondEvent.AFTListSelectedValue()
-								If Not (Me.CMB_EventSecondLocation_SecondEvent.SelectedIndex < 0) Then .EventSecondLocation(z) = Me.CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue()
-								If Not (Me.CMB_EventSecondObject_SecondEvent.SelectedIndex < 0) Then .EventSecondObject(z) = Me.CMB_EventSecondObject_SecondEvent.AFTListSelectedValue()
+								If Not (Me.CMB_EventFirstLocation_SecondEvent.SelectedIndex < 0) Then .EventFirstLocation(z) = Me.CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue()
+								If Not (Me.CMB_EventFirstObject_SecondEvent.SelectedIndex < 0) Then .EventFirstObject(z) = Me.CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue()
+								If Not (Me.CMB_EventSecondLocation_SecondEvent.SelectedIndex < 0) Then .EventSecondLocation(z) = Me.CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue()
+								If Not (Me.CMB_EventSecondObject_SecondEvent.SelectedIndex < 0) Then .EventSecondObject(z) = Me.CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue()
 							End If
 
 					End Select

@@ -144,10 +144,10 @@ Partial Friend Class Branch_Form
         ' Entry 0 copies from the parent and passes tag 0 instead of looking up a junction
         ' number.
         If DetailsText = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             CopyOtherJct(OtherJctIndex, 0, True)
         Else
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             Dim tempJctTag As Integer = JctObj(OtherJctIndex).Number
             ' Picking this junction itself does nothing.
             If OtherJctIndex = CurrentJctIndex Then

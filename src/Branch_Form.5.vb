@@ -254,7 +254,7 @@ Partial Friend Class Branch_Form
                             LoadEventsinCombo(CMB_EventParameter_FirstEvent)
                             ' A negative parameter leaves all event controls for this set empty.
                             If .EventParameter(TransSet) >= 0 Then
-                                Ndx = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(TransSet))
+                                Ndx = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventParameter_FirstEvent.SelectedIndex = Ndx
                                 End If
@@ -264,7 +264,7 @@ Partial Friend Class Branch_Form
                                 If Ndx = 0 Then
                                     CType(FRM_EventTab_FirstEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(TransSet), "000") 'Change multicondition form selection to stored value
                                 End If
-                                Ndx = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(TransSet))
+                                Ndx = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(TransSet))
                                 EventParam = .EventParameter(TransSet)
                                 ' For parameters other than 8, 9 and 10, an operator of 2 or one
                                 ' missing from the list blanks the operator and marks the value as
@@ -283,19 +283,19 @@ Partial Friend Class Branch_Form
                                 If Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(TransSet), False, False, False) Then
                                     TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(TransSet))
                                 End If
-                                Ndx = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(TransSet))
+                                Ndx = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventFirstLocation_FirstEvent.SelectedIndex = Ndx
                                 End If
-                                Ndx = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(TransSet))
+                                Ndx = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventFirstObject_FirstEvent.SelectedIndex = Ndx
                                 End If
-                                Ndx = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(TransSet))
+                                Ndx = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventSecondLocation_FirstEvent.SelectedIndex = Ndx
                                 End If
-                                Ndx = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(TransSet))
+                                Ndx = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventSecondObject_FirstEvent.SelectedIndex = Ndx
                                 End If
@@ -303,14 +303,14 @@ Partial Friend Class Branch_Form
                         Case 1
                             LoadEventsinCombo(CMB_EventParameter_SecondEvent)
                             If .EventParameter(TransSet) >= 0 Then
-                                Ndx = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(TransSet))
+                                Ndx = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventParameter_SecondEvent.SelectedIndex = Ndx
                                 End If
                                 If Ndx = 0 Then
                                     CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(TransSet), "000") 'Change multicondition form selection to stored value
                                 End If
-                                Ndx = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(TransSet))
+                                Ndx = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(TransSet))
                                 EventParam = .EventParameter(TransSet)
                                 If EventParam <> 8 And EventParam <> 10 And EventParam <> 9 And (.EventOperator(TransSet) = 2 Or Ndx = -1) Then
                                     CMB_EventOperator_SecondEvent.ResetText()
@@ -324,19 +324,19 @@ Partial Friend Class Branch_Form
                                 If Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(TransSet), False, False, False) Then
                                     TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(TransSet))
                                 End If
-                                Ndx = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(TransSet))
+                                Ndx = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventFirstLocation_SecondEvent.SelectedIndex = Ndx
                                 End If
-                                Ndx = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(TransSet))
+                                Ndx = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventFirstObject_SecondEvent.SelectedIndex = Ndx
                                 End If
-                                Ndx = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(TransSet))
+                                Ndx = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventSecondLocation_SecondEvent.SelectedIndex = Ndx
                                 End If
-                                Ndx = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(TransSet))
+                                Ndx = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(TransSet))
                                 If Ndx >= 0 Then
                                     CMB_EventSecondObject_SecondEvent.SelectedIndex = Ndx
                                 End If
@@ -432,7 +432,7 @@ Partial Friend Class Branch_Form
                 ' flow, and -1 for the percentage column, which has no unit.
                 .set_Cell(CellPropertySettings.flexcpData, 0, 1, 24)
                 If OPT_AbsoluteTransient_Absolute.Checked Then
-                    .set_TextMatrix(0, 2, "Mass Flow " & vbCrLf & "(" & CMB_FlowUnits.AFTListSelectedNameDisplayText() & ")")
+                    .set_TextMatrix(0, 2, "Mass Flow " & vbCrLf & "(" & CMB_FlowUnits.RENVEVIAListSelectedNameDisplayText() & ")")
                     .set_Cell(CellPropertySettings.flexcpData, 0, 2, 5)
                 Else
                     .set_TextMatrix(0, 2, "% Flow of" & vbCrLf & "Steady State")
@@ -546,7 +546,7 @@ Partial Friend Class Branch_Form
         ' the top but left unselected, so nothing is copied until the user picks it.
         PIX = ComponentData.ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If PIX > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", PIX)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", PIX)
             CMB_SameAs.SelectedIndex = -1
         End If
 

@@ -251,7 +251,7 @@ Partial Friend Class Branch_Form
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
             ' Any selection is cleared at once, so this list works as display only.
-            If (.AFTList.Count > 0) Then
+            If (.RENVEVIAList.Count > 0) Then
                 .SelectedIndex = -1
             End If
         End With
@@ -268,7 +268,7 @@ Partial Friend Class Branch_Form
         With CMB_EventParameter_FirstEvent
             ' An index of -1, as when the combo is cleared or reloaded, loads no event fields.
             If (.SelectedIndex >= 0) Then
-                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.AFTListSelectedValue, FRM_EventTab_FirstEvent, Me, GlobalDeclarations.junctionEventTabsEnum.jctFirstEvent)
+                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue, FRM_EventTab_FirstEvent, Me, GlobalDeclarations.junctionEventTabsEnum.jctFirstEvent)
             End If
         End With
 
@@ -278,7 +278,7 @@ Partial Friend Class Branch_Form
 
         With CMB_EventParameter_SecondEvent
             If (.SelectedIndex >= 0) Then
-                LoadFieldsforEvent(CMB_EventParameter_SecondEvent.AFTListSelectedValue, FRM_EventTab_SecondEvent, Me, GlobalDeclarations.junctionEventTabsEnum.jctSecondEvent)
+                LoadFieldsforEvent(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue, FRM_EventTab_SecondEvent, Me, GlobalDeclarations.junctionEventTabsEnum.jctSecondEvent)
             End If
         End With
 

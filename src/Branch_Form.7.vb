@@ -200,7 +200,7 @@ Partial Friend Class Branch_Form
 
         ' The item's Value is the user set ID, not the alert index. It is mapped first, and a
         ' result of 0 or less leaves the junction unchanged.
-        UserDesignAlertID = CType(LST_DesignAlerts.Items.Item(e.Index), RENVEVIAListItem).Value
+        UserDesignAlertID = CType(LST_DesignAlerts.Items.Item(e.Index), AFTListItem).Value
         ' e.NewValue is a CheckState. CBool makes Unchecked False and both Checked and
         ' Indeterminate True.
         NewValue = CBool(e.NewValue)
@@ -490,7 +490,7 @@ Partial Friend Class Branch_Form
         If (e.Col = 2 Or e.Col = 3 Or e.Col = 4) Then
             If IsNumeric(Value) Then
                 If CSingle(Value) < 0 And (e.Col = 2 Or e.Col = 3) Then
-                    Icon = My.Resources.renvevia16_AnalysisSetup_Undefined
+                    Icon = My.Resources.aft16_AnalysisSetup_Undefined
                     IconSize = New Size(16, 16)
                     iconX = e.Bounds.Right - IconSize.Width - 5
                     ' Centres the 16 px icon vertically and keeps it 5 px from the right edge.
@@ -504,7 +504,7 @@ Partial Friend Class Branch_Form
 
                 End If
             Else
-                Icon = My.Resources.renvevia16_AnalysisSetup_Undefined
+                Icon = My.Resources.aft16_AnalysisSetup_Undefined
                 IconSize = New Size(16, 16)
                 iconX = e.Bounds.Right - IconSize.Width - 5
                 iconY = e.Bounds.Top + (e.Bounds.Height - IconSize.Height) / 2

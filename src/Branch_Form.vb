@@ -38,8 +38,8 @@ Partial Friend Class Branch_Form
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BTN_EditControlTransGrid_FirstTransient As RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditControlTransGrid_SecondTransient As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditControlTransGrid_FirstTransient As AFTButtonSplit
+    Friend WithEvents BTN_EditControlTransGrid_SecondTransient As AFTButtonSplit
     Friend WithEvents LBL_LayersInfoHelp As System.Windows.Forms.LinkLabel
 #End Region
 

@@ -129,7 +129,7 @@ Friend Class Cancel_Form
 
     Friend Sub ShowFileConversion(ByRef LocalFileName As String)
         Me.Text = "File Conversion"
-        LBL_Info.Text = "Converting '" & LocalFileName & "' to " & RENVEVIAAppNameVer & " format. Please wait."
+        LBL_Info.Text = "Converting '" & LocalFileName & "' to " & AFTAppNameVer & " format. Please wait."
         CancelButtonShown = True
         ArangeForm()
         Application.DoEvents()
@@ -167,9 +167,9 @@ Friend Class Cancel_Form
                 LBL_Info.Text = "Looking for application and module licenses. This may take a minute or two. Please wait."
         End Select
         If AtStartup Then
-            Text = RENVEVIAAppNameVer & " Startup"
+            Text = AFTAppNameVer & " Startup"
         Else
-            Text = RENVEVIAAppNameVer & " Protection Check"
+            Text = AFTAppNameVer & " Protection Check"
         End If
         BTN_Cancel.Visible = False
         Call SetFormHeight(Me, LBL_Info, 10)

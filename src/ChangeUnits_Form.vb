@@ -98,9 +98,9 @@ Friend Class ChangeUnits_Form
         ' ObjType -1 uses the diameter family and 0 uses the small diameter family.
         If mvarFormUsage = formusageEnum.formUsageSizingCostDB Then
             If ObjType = -1 Then
-                LBL_Grid.Text = GetAFTInternalUnit(UnitTypeEnum.DiameterUnitType, LST_Units.Items(LST_Units.SelectedIndex).ToString)
+                LBL_Grid.Text = GetRENVEVIAInternalUnit(UnitTypeEnum.DiameterUnitType, LST_Units.Items(LST_Units.SelectedIndex).ToString)
             ElseIf ObjType = 0 Then
-                LBL_Grid.Text = GetAFTInternalUnit(UnitTypeEnum.DiameterSmallUnitType, LST_Units.Items(LST_Units.SelectedIndex).ToString)
+                LBL_Grid.Text = GetRENVEVIAInternalUnit(UnitTypeEnum.DiameterSmallUnitType, LST_Units.Items(LST_Units.SelectedIndex).ToString)
             End If
             ' Close does not leave this method. Execution goes on through the dispatch below, and
             ' DialogResult ends up OK.
@@ -176,7 +176,7 @@ Friend Class ChangeUnits_Form
 
 		' An empty list selection becomes "". Otherwise the trimmed display name is mapped to the
 		' internal unit name, and that internal name is what the stored units are compared with.
-		NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetAFTInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
+		NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetRENVEVIAInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
 		' Picking the units already shown changes nothing, so the grid and the stored setting stay
 		' as they are.
 		If OldUnits = NewUnits Then Exit Sub
@@ -336,7 +336,7 @@ Friend Class ChangeUnits_Form
 
         Dim NewUnitsTrimmed As String = LST_Units.Text.Trim  'ConvUnit in language file is not trimmed but units are
 
-        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetAFTInternalUnit(LocalOutputObj.UnitType, NewUnitsTrimmed))
+        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetRENVEVIAInternalUnit(LocalOutputObj.UnitType, NewUnitsTrimmed))
         If OldUnits = NewUnits Then Exit Sub
 
         'Update the default display screen units
@@ -446,7 +446,7 @@ Friend Class ChangeUnits_Form
         col = ChangeColumn
 
         Dim NewUnitsTrimmed As String = LST_Units.Text.Trim  'ConvUnit in language file is not trimmed but units are
-        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetAFTInternalUnit(LocalOutputObj.UnitType, NewUnitsTrimmed))
+        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetRENVEVIAInternalUnit(LocalOutputObj.UnitType, NewUnitsTrimmed))
         GetMSRowIndexForSummary(SummaryGridIndex, MaxRowsInGrid, MSRowIndicies)
 
         ReDim Values(MaxRowsInGrid)
@@ -745,14 +745,14 @@ Friend Class ChangeUnits_Form
                 With Units_Mod.UnitFamily(UnitTypeEnum.DiameterUnitType)
                     Dim i As Integer
                     For i = 1 To Units_Mod.UnitFamily(UnitTypeEnum.DiameterUnitType).NumUnits
-                        LST_Units.AFTListAdd(.UnitType(i).AlternateUnit, i)
+                        LST_Units.RENVEVIAListAdd(.UnitType(i).AlternateUnit, i)
                     Next i
                 End With
             ElseIf ObjType = 0 Then
                 With Units_Mod.UnitFamily(UnitTypeEnum.DiameterSmallUnitType)
                     Dim i As Integer
                     For i = 1 To Units_Mod.UnitFamily(UnitTypeEnum.DiameterSmallUnitType).NumUnits
-                        LST_Units.AFTListAdd(.UnitType(i).AlternateUnit, i)
+                        LST_Units.RENVEVIAListAdd(.UnitType(i).AlternateUnit, i)
                     Next i
                 End With
             End If
@@ -813,7 +813,7 @@ Friend Class ChangeUnits_Form
 		OldUnits = ComponentData.OutputData.DisplayOrderPipeTrans(DisplayOrderIndex).OutputDisplayUnits
         If EmptyString(OldUnits) Then Exit Sub
 
-		NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetAFTInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
+		NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetRENVEVIAInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
 		If OldUnits = NewUnits Then Exit Sub
 
 		'Update the default display screen units
@@ -951,7 +951,7 @@ Friend Class ChangeUnits_Form
         OldUnits = ComponentData.OutputData.DisplayOrderJctTrans(DisplayOrderIndex).OutputDisplayUnits
         If EmptyString(OldUnits) Then Exit Sub
 
-        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetAFTInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
+        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetRENVEVIAInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
         If OldUnits = NewUnits Then Exit Sub
 
 		'Update the default display screen units
@@ -1114,7 +1114,7 @@ Friend Class ChangeUnits_Form
 
         If EmptyString(OldU) Then Exit Sub
 
-        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetAFTInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
+        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetRENVEVIAInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
         If OldU = NewUnits Then Exit Sub
         ComponentData.OutputData.DisplayOrderPipeInternal(DisplayOrderIndex).OutputDisplayUnits = NewUnits
 
@@ -1283,7 +1283,7 @@ Friend Class ChangeUnits_Form
             .Col = .MouseDownCol
         End With
 
-        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetAFTInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
+        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetRENVEVIAInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
 
         OldU = ComponentData.OutputData.DisplayOrderPipeOpt(DisplayOrderIndex).OutputDisplayUnits
 
@@ -1431,7 +1431,7 @@ Friend Class ChangeUnits_Form
             .Col = .MouseDownCol
         End With
 
-        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetAFTInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
+        NewUnits = If(String.IsNullOrEmpty(LST_Units.Text), "", GetRENVEVIAInternalUnit(LocalOutputObj.UnitType, LST_Units.Text.Trim))
 
         OldU = ComponentData.OutputData.DisplayOrderPipeHT(DisplayOrderIndex).OutputDisplayUnits
 

@@ -367,7 +367,7 @@ Partial Public Class CheckValveForceBalance_Form
                         ' Only torque units with Status 1 get a "/deg" counterpart in the spring
                         ' constant combo. The torque unit index is passed with each entry.
                         If .UnitType(Index).Status = 1 Then
-                            Me.CMB_SpringConstantUnits.AFTListAdd(.UnitType(Index).AlternateUnit & "/deg", .UnitType(Index).Name & "/deg", Index)
+                            Me.CMB_SpringConstantUnits.RENVEVIAListAdd(.UnitType(Index).AlternateUnit & "/deg", .UnitType(Index).Name & "/deg", Index)
                         End If
                     Next
                 End With
@@ -378,16 +378,16 @@ Partial Public Class CheckValveForceBalance_Form
                 ' The spring constant unit is chosen in this order: the preferred torque unit with
                 ' "/deg" appended, then the unit-system entry, then the first list entry. It is
                 ' left unselected when the list is empty.
-                ListIndex = CMB_SpringConstantUnits.AFTListGetIndex(ComponentData.ParameterData.PreferredUnits(UnitFamilyEnum.Torque) & "/deg")
+                ListIndex = CMB_SpringConstantUnits.RENVEVIAListGetIndex(ComponentData.ParameterData.PreferredUnits(UnitFamilyEnum.Torque) & "/deg")
                 If ListIndex >= 0 Then
-                    Me.CMB_SpringConstantUnits.SelectedItem = Me.CMB_SpringConstantUnits.AFTList(ListIndex)
+                    Me.CMB_SpringConstantUnits.SelectedItem = Me.CMB_SpringConstantUnits.RENVEVIAList(ListIndex)
                 Else
-                    ListIndex = Me.CMB_SpringConstantUnits.AFTListGetIndex(UnitFamily(UnitFamilyEnum.Torque)(ComponentData.ParameterData.UnitSystem))
+                    ListIndex = Me.CMB_SpringConstantUnits.RENVEVIAListGetIndex(UnitFamily(UnitFamilyEnum.Torque)(ComponentData.ParameterData.UnitSystem))
 
                     If ListIndex >= 0 Then
-                        Me.CMB_SpringConstantUnits.SelectedItem = Me.CMB_SpringConstantUnits.AFTList(ListIndex)
-                    ElseIf Me.CMB_SpringConstantUnits.AFTList.Count > 0 Then
-                        Me.CMB_SpringConstantUnits.SelectedItem = Me.CMB_SpringConstantUnits.AFTList(0)
+                        Me.CMB_SpringConstantUnits.SelectedItem = Me.CMB_SpringConstantUnits.RENVEVIAList(ListIndex)
+                    ElseIf Me.CMB_SpringConstantUnits.RENVEVIAList.Count > 0 Then
+                        Me.CMB_SpringConstantUnits.SelectedItem = Me.CMB_SpringConstantUnits.RENVEVIAList(0)
                     End If
                 End If
             End With

@@ -263,7 +263,7 @@ Partial Public Class CheckValveForceBalance_Form
             End If
         End If
 
-        If GRP_ValveOrientation.RENVEVIAChecked Then
+        If GRP_ValveOrientation.AFTChecked Then
             If OPT_ValveOrientation_SpecifyAngle.Checked Then
                 If CMB_ValveOrientationAngle.Text.Length > 0 Then
                     CommonControls.CheckParameterMagnitude(CMB_ValveOrientationAngle, "User Specified Orientation Angle", 0.0F, magnitudeValueTypeEnum.Inclusive, 90.0F, magnitudeValueTypeEnum.Inclusive, Cancel)

@@ -10,7 +10,7 @@ Partial Class CheckValveForceBalance_Form
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.FRM_ValveCvData = New System.Windows.Forms.GroupBox()
-        Me.BTN_EditCvThetaGrid = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_EditCvThetaGrid = New CodeBase.AFTButtonSplit()
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem()
@@ -83,7 +83,7 @@ Partial Class CheckValveForceBalance_Form
         Me.CMB_Counterweight_CGUnits = New CodeBase.SelteVel()
         Me.CMB_Counterweight_WeightUnits = New CodeBase.SelteVel()
         Me.CHK_SwingEnableCounterweight = New System.Windows.Forms.CheckBox()
-        Me.GRP_ValveOrientation = New CodeBase.RENVEVIACheckedGroupBox()
+        Me.GRP_ValveOrientation = New CodeBase.AFTCheckedGroupBox()
         Me.LBL_ValveOrientationUserSpecDeg = New System.Windows.Forms.Label()
         Me.OPT_ValveOrientation_SpecifyAngle = New System.Windows.Forms.RadioButton()
         Me.OPT_ValveOrientation_Horizontal = New System.Windows.Forms.RadioButton()
@@ -112,7 +112,7 @@ Partial Class CheckValveForceBalance_Form
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(637, 12)
         Me.BTN_OK.Name = "BTN_OK"
@@ -128,7 +128,7 @@ Partial Class CheckValveForceBalance_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = Global.CodeBase.My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = Global.CodeBase.My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(637, 41)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -164,7 +164,7 @@ Partial Class CheckValveForceBalance_Form
         '
         Me.BTN_EditCvThetaGrid.AutoSize = True
         Me.BTN_EditCvThetaGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditCvThetaGrid.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditCvThetaGrid.Image = Global.CodeBase.My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditCvThetaGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditCvThetaGrid.Location = New System.Drawing.Point(8, 384)
         Me.BTN_EditCvThetaGrid.Name = "BTN_EditCvThetaGrid"
@@ -184,14 +184,14 @@ Partial Class CheckValveForceBalance_Form
         '
         'mPaste
         '
-        Me.mPaste.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = Global.CodeBase.My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(295, 26)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = Global.CodeBase.My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(295, 26)
         Me.mClear.Text = "Clear All Data"
@@ -204,7 +204,7 @@ Partial Class CheckValveForceBalance_Form
         '
         'mCopy
         '
-        Me.mCopy.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = Global.CodeBase.My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(295, 26)
         Me.mCopy.Text = "C&opy to Clipboard"
@@ -1005,8 +1005,8 @@ Partial Class CheckValveForceBalance_Form
         '
         'GRP_ValveOrientation
         '
-        Me.GRP_ValveOrientation.RENVEVIALineColor = System.Drawing.Color.LightGray
-        Me.GRP_ValveOrientation.RENVEVIAText = "Custom Orientation (Horizontal Default)"
+        Me.GRP_ValveOrientation.AFTLineColor = System.Drawing.Color.LightGray
+        Me.GRP_ValveOrientation.AFTText = "Custom Orientation (Horizontal Default)"
         Me.GRP_ValveOrientation.Controls.Add(Me.LBL_ValveOrientationUserSpecDeg)
         Me.GRP_ValveOrientation.Controls.Add(Me.OPT_ValveOrientation_SpecifyAngle)
         Me.GRP_ValveOrientation.Controls.Add(Me.OPT_ValveOrientation_Horizontal)

@@ -46,7 +46,7 @@ Partial Public Class CheckValveForceBalance_Form
     Friend WithEvents TIM_VisibleLength As System.Windows.Forms.Timer
     Friend WithEvents FlyoutPanel1 As DevExpress.Utils.FlyoutPanel
     Friend WithEvents FlyoutPanelControl1 As DevExpress.Utils.FlyoutPanelControl
-    Friend WithEvents GRP_ValveOrientation As RENVEVIACheckedGroupBox
+    Friend WithEvents GRP_ValveOrientation As AFTCheckedGroupBox
     Friend WithEvents GRP_DisplacedFluidMass As System.Windows.Forms.GroupBox
     Friend WithEvents GRP_SpringProperties As System.Windows.Forms.GroupBox
     Friend WithEvents CHK_SwingIncludeSpring As System.Windows.Forms.CheckBox
@@ -63,7 +63,7 @@ Partial Public Class CheckValveForceBalance_Form
     Friend WithEvents mCvVsTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BTN_EditCvThetaGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditCvThetaGrid As AFTButtonSplit
     Friend WithEvents GRP_CounterweightLever As System.Windows.Forms.GroupBox
     Friend WithEvents CHK_SwingEnableCounterweight As System.Windows.Forms.CheckBox
 
@@ -88,7 +88,6 @@ Partial Public Class CheckValveForceBalance_Form
     '* This variable remembers how the form is used. This cannot be set in design because
     '  multiple copies of the form are needed for setting up each valve condition.
     '  Usage options are listed in the specwinUsageEnum.
-    Private FormUsage As GlobalDeclarations.specwinUsageEnum
 
 #End Region
 

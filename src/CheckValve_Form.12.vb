@@ -14,8 +14,6 @@ Partial Class CheckValve_Form
         transientTypeClosing
     End Enum
 
-    Private Property IsLoadingUnits As Boolean
-
 #Region "Grid Mouse Wheel"
     'allow scrolling with the mouse over the grid cells instead of the scroll bar
     Private Sub GRD_Constants_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_Constants.MouseWheel

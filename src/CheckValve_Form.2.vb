@@ -12,8 +12,6 @@ Partial Class CheckValve_Form
     ''' </summary>
     Private ModelSavedStateAfterClose As Boolean = GlobalDeclarations.ModelSavedFlag
 
-    Private IsLoadingUnits As Boolean = False
-
     Public TTController As New DevExpress.Utils.ToolTipController
 
     <System.Diagnostics.DebuggerNonUserCode()> _

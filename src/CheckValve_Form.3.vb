@@ -32,7 +32,7 @@ Partial Friend Class CheckValve_Form
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
 #End Region
 
 #End Region

@@ -398,8 +398,8 @@ Partial Friend Class CheckValve_Form
         Me.FRM_DeltaPressure.Text = "Delta &Pressure to Reopen"
         Me.OPT_InitialPressure_Head.Visible = False : Me.OPT_InitialPressure_Pressure.Visible = False
 
-        Me.TAB_OpeningTransient.Image = My.Resources.renvevia16_Flag_Blue
-        Me.TAB_ClosingTransient.Image = My.Resources.renvevia16_Flag_Green
+        Me.TAB_OpeningTransient.Image = My.Resources.aft16_Flag_Blue
+        Me.TAB_ClosingTransient.Image = My.Resources.aft16_Flag_Green
 
 
         'ADVANCED USER STUFF

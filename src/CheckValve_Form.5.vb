@@ -8,12 +8,12 @@ Partial Friend Class CheckValve_Form
 	
 	Public WithEvents GRD_TransientData_ClosingTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 	Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
-	Public WithEvents TAB_Transient As CodeBase.AFTTabPage
+	Public WithEvents TAB_Transient As CodeBase.RENVEVIATabPage
 	Public WithEvents OPT_SpecialCondition_Closed As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_SpecialCondition_Open As System.Windows.Forms.RadioButton
 	Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
 	Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
-	Public WithEvents TAB_Optional As CodeBase.AFTTabPage
+	Public WithEvents TAB_Optional As CodeBase.RENVEVIATabPage
 
 	''' <summary>
 	''' Loads a library junction into FormJctObj and then into the controls. SetUpCustomData and
@@ -402,7 +402,7 @@ Partial Friend Class CheckValve_Form
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
             ' The list is display-only, so any selection is cleared at once.
-            If .AFTList.Count > 0 Then .SelectedIndex = -1
+            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
 	
@@ -837,11 +837,11 @@ Partial Friend Class CheckValve_Form
 		' index.
 		If UserChoiceStr = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
 			'*** Get Index In Pipe List Of Item Selected From The Menu ***
-			ThisPipeIndex = CMB_SameAs.AFTListSelectedValue()
+			ThisPipeIndex = CMB_SameAs.RENVEVIAListSelectedValue()
 		    CopyOtherJct(ThisPipeIndex, 0, True)
 
         Else
-            i = CMB_SameAs.AFTListSelectedValue()
+            i = CMB_SameAs.RENVEVIAListSelectedValue()
             j = JctObj(i).Number
             ' Copying from the junction being edited is skipped.
             If i = CurrentJctIndex Then Exit Sub

@@ -7,7 +7,7 @@ Imports RENVEVIAModules.CommonControls_Mod
 Imports RENVEVIAModules.NodeRENVEVIA_Mod
 Imports RENVEVIAModules.UtilityModule_Mod
 Imports System.Drawing
-Imports DBCustom_Mod
+Imports CodeBase.DBCustom_Mod
 Imports Arrow_ComponentData
 
 #End Region

@@ -258,7 +258,7 @@ Partial Friend Class CheckValve_Form
             .ClearAllDesignAlerts()
             ' The alerts were cleared just above, so an alert unchecked in the list is removed
             ' from the junction.
-            For Each CurrentAlert As RENVEVIAListItem In LST_DesignAlerts.CheckedItems
+            For Each CurrentAlert As AFTListItem In LST_DesignAlerts.CheckedItems
                 .AddDesignAlert(CurrentAlert.Value, ComponentData.alertStateEnum.Alert, ComponentData.objtypesEnum.objtypeJct)
             Next
 

@@ -15,15 +15,15 @@ Partial Class CheckValve_Form
     Public WithEvents TXT_Check As TextBox
     Public WithEvents BTN_ScaleMultiplier As Button
     Public WithEvents BTN_GetNominalID As Button
-    Public WithEvents TAB_LossMultipliers As AFTTabPage
+    Public WithEvents TAB_LossMultipliers As RENVEVIATabPage
     Public WithEvents LBL_MaxAxisValue As Label
     Public WithEvents TXT_MaxAxisValue As TextBox
     Public WithEvents BTN_UpdateGraph As Button
-    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
     Public WithEvents IMG_Equation As PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_Parameters As AFTTabPage
-    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents TAB_Parameters As RENVEVIATabPage
+    Public WithEvents TAB_Curve As RENVEVIATab
     Public WithEvents LBL_FD As Label
     Public WithEvents LBL_FL As Label
     Public WithEvents LBL_xt As Label
@@ -33,12 +33,12 @@ Partial Class CheckValve_Form
     Public WithEvents LBL_FLOptional As Label
     Public WithEvents LBL_Loss As Label
     Public WithEvents _FRM_TabFolder_0 As Panel
-    Public WithEvents TAB_ValveModel As AFTTabPage
+    Public WithEvents TAB_ValveModel As RENVEVIATabPage
     Public WithEvents OPT_AbsoluteTransient_Relative As RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As RadioButton
     Public WithEvents BTN_ShowGraph_OpeningTransient As Button
     Public WithEvents GRD_TransientData_OpeningTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_OpeningTransient As Panel
-    Public WithEvents TAB_OpeningTransient As AFTTabPage
+    Public WithEvents TAB_OpeningTransient As RENVEVIATabPage
     Public WithEvents BTN_ShowGraph_ClosingTransient As Button
 End Class

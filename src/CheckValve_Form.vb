@@ -1,5 +1,5 @@
-Imports Junction_Mod
-Imports GlobalDeclarations
+Imports CodeBase.Junction_Mod
+Imports CodeBase.GlobalDeclarations
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class CheckValve_Form
@@ -28,8 +28,8 @@ Partial Class CheckValve_Form
     ''' </summary>
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents FRM_TransientTab_ClosingTransient As System.Windows.Forms.Panel
-    Friend WithEvents TAB_ClosingTransient As AFTTabPage
-    Friend WithEvents TAB_TransientData As AFTTab
+    Friend WithEvents TAB_ClosingTransient As RENVEVIATabPage
+    Friend WithEvents TAB_TransientData As RENVEVIATab
     Friend WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Friend WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
@@ -67,11 +67,11 @@ Partial Class CheckValve_Form
     Friend WithEvents mClear As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GRA_Curve As AFTGraph
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
     Friend WithEvents CHK_AllowReopen As System.Windows.Forms.CheckBox
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TAB_DesignAlerts As AFTTabPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents mCvVsTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PNL_WithoutInertia As AFTPanel
     Friend WithEvents LBL_WithoutInertia As System.Windows.Forms.Label

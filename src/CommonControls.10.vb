@@ -112,10 +112,10 @@ Partial Module CommonControls
       For Each ctl As Control In c.Controls
          ' Recursion stops at a list control, so list controls nested inside another list control
          ' are not initialised.
-         If TypeOf ctl Is RENVEVIAListControl Then
+         If TypeOf ctl Is AFTListControl Then
             ' BindStart and BindEnd are called as a pair with nothing in between.
-            DirectCast(ctl, RENVEVIAListControl).BindStart()
-            DirectCast(ctl, RENVEVIAListControl).BindEnd()
+            DirectCast(ctl, AFTListControl).BindStart()
+            DirectCast(ctl, AFTListControl).BindEnd()
          Else
             If ctl.Controls.Count > 0 Then
                InitListControls(ctl)

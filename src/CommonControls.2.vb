@@ -16,7 +16,7 @@ Partial Module CommonControls
   ''' <param name="ForceXInteger"></param>
   ''' <param name="ForceYInteger"></param>
   ''' <remarks></remarks>
-  Friend Sub FormatGraphVisualsBestFit(ByRef GraphObject As AFTGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MinXValue As Double, ByVal MaxXValue As Double, ByVal MinYValue As Double, ByVal MaxYValue As Double, Optional ByVal MinY2Value As Double = Double.NaN, Optional ByVal MaxY2Value As Double = Double.NaN, Optional ByVal MaxNumTicks As Integer = 10, Optional ByVal ForceXInteger As Boolean = False, Optional ByVal ForceYInteger As Boolean = False)
+  Friend Sub FormatGraphVisualsBestFit(ByRef GraphObject As RENVEVIAGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MinXValue As Double, ByVal MaxXValue As Double, ByVal MinYValue As Double, ByVal MaxYValue As Double, Optional ByVal MinY2Value As Double = Double.NaN, Optional ByVal MaxY2Value As Double = Double.NaN, Optional ByVal MaxNumTicks As Integer = 10, Optional ByVal ForceXInteger As Boolean = False, Optional ByVal ForceYInteger As Boolean = False)
 
     ' These copies keep the caller's values from before any substitution, widening or zero
     ' adjustment. The padding checks below compare the nice range against them.
@@ -407,13 +407,13 @@ Partial Module CommonControls
   ''' <param name="LocalTab"></param>
   ''' <param name="LocalKey"></param>
   ''' <remarks></remarks>
-  Friend Sub RemoveTabFromTabStrip(ByRef LocalTab As AFTTab, ByRef LocalKey As String)
+  Friend Sub RemoveTabFromTabStrip(ByRef LocalTab As RENVEVIATab, ByRef LocalKey As String)
 
     Try
 
       ' A key with no page leaves the tabs unchanged. Any exception from the lookup or removal is
       ' swallowed.
-      Dim currentTab As AFTTabPage = LocalTab.TabPageFromKey(LocalKey)
+      Dim currentTab As RENVEVIATabPage = LocalTab.TabPageFromKey(LocalKey)
       If currentTab IsNot Nothing Then LocalTab.TabPages.Remove(currentTab)
 
     Catch ex As Exception
@@ -547,7 +547,7 @@ Partial Module CommonControls
 
   End Function
 
-  Friend Function SaveCheckedItemsInList(ByRef ListLocal As AFTCheckedListBox) As List(Of AFTListItem)
+  Friend Function SaveCheckedItemsInList(ByRef ListLocal As RENVEVIACheckedListBox) As List(Of AFTListItem)
 
     SaveCheckedItemsInList = New List(Of AFTListItem)()
 
@@ -574,7 +574,7 @@ Partial Module CommonControls
   ''' <param name="MajorY2Tick"></param>
   ''' <param name="MinorY2Tick"></param>
   ''' <remarks></remarks>
-  Friend Sub FormatGraphVisualsManuallyTickSpacing(ByRef GraphObject As AFTGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MajorXTick As Double, ByVal MinorXTick As Double, ByVal MajorYTick As Double, ByVal MinorYTick As Double, Optional ByVal MajorY2Tick As Double = Double.NaN, Optional ByVal MinorY2Tick As Double = Double.NaN)
+  Friend Sub FormatGraphVisualsManuallyTickSpacing(ByRef GraphObject As RENVEVIAGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MajorXTick As Double, ByVal MinorXTick As Double, ByVal MajorYTick As Double, ByVal MinorYTick As Double, Optional ByVal MajorY2Tick As Double = Double.NaN, Optional ByVal MinorY2Tick As Double = Double.NaN)
     FormatGraphVisuals(GraphObject, True, AlwaysShowZeroLevel)
 
     'format axis by pre-set increments
@@ -610,7 +610,7 @@ Partial Module CommonControls
   ''' <param name="MinY2Value"></param>
   ''' <param name="MaxY2Value"></param>
   ''' <remarks></remarks>
-  Friend Sub FormatGraphVisualsManuallyAxisMaxMin(ByRef GraphObject As AFTGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MinXValue As Double, ByVal MaxXValue As Double, ByVal MinYValue As Double, ByVal MaxYValue As Double, Optional ByVal MinY2Value As Double = Double.NaN, Optional ByVal MaxY2Value As Double = Double.NaN)
+  Friend Sub FormatGraphVisualsManuallyAxisMaxMin(ByRef GraphObject As RENVEVIAGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MinXValue As Double, ByVal MaxXValue As Double, ByVal MinYValue As Double, ByVal MaxYValue As Double, Optional ByVal MinY2Value As Double = Double.NaN, Optional ByVal MaxY2Value As Double = Double.NaN)
 
     'start with generic formatting
     FormatGraphVisuals(GraphObject, False, AlwaysShowZeroLevel)
@@ -659,12 +659,12 @@ Partial Module CommonControls
 
 #Region "UI Interface Commands"
 
-  Friend Sub SaveItemsInListToArray(ByRef ListLocal As AFTCheckedListBox, ByRef ItemArray() As Integer, Optional ByRef SetUnselectedToNegative As Boolean = True)
+  Friend Sub SaveItemsInListToArray(ByRef ListLocal As RENVEVIACheckedListBox, ByRef ItemArray() As Integer, Optional ByRef SetUnselectedToNegative As Boolean = True)
 
     With ListLocal
 
       'Catch in case user is not populating commonly selected things
-      If .AFTList.Count = 0 Then
+      If .RENVEVIAList.Count = 0 Then
 
         ' An empty list leaves ItemArray as Nothing, so callers must check before indexing.
         ItemArray = Nothing
@@ -673,10 +673,10 @@ Partial Module CommonControls
 
       If .SelectionMode = SelectionMode.None And .SelectionMode = SelectionMode.One Then SetUnselectedToNegative = False
 
-      ReDim ItemArray(.AFTList.Count - 1)
+      ReDim ItemArray(.RENVEVIAList.Count - 1)
 
-      For i As Integer = 0 To .AFTList.Count - 1
-        ItemArray(i) = ListLocal.AFTList(i).Value
+      For i As Integer = 0 To .RENVEVIAList.Count - 1
+        ItemArray(i) = ListLocal.RENVEVIAList(i).Value
         If SetUnselectedToNegative = True Then
           ' Unchecked items are stored as the negated Value. A Value of 0 reads the same whether
           ' checked or not.

@@ -273,7 +273,7 @@ Partial Module CommonControls
     ''' <param name="NumSelectedObjectsLocal">Pre-existing number of selected objects</param>
     ''' <param name="SelectedObjectsLocal">Pre-existing array of selected objects</param>
     ''' <remarks></remarks>
-    Friend Sub StoreListSelections(ByRef List1 As AFTCheckedListBox, ByRef NumSelectedObjectsLocal As Integer, _
+    Friend Sub StoreListSelections(ByRef List1 As RENVEVIACheckedListBox, ByRef NumSelectedObjectsLocal As Integer, _
      ByRef SelectedObjectsLocal() As Boolean)
         Dim Item As Integer
         With List1
@@ -363,7 +363,7 @@ Partial Module CommonControls
     ''' <remarks>9/21/2007: This procedure will be different for multi- and single-select
     ''' 4/15/08: Added logic to account for deleted items (condition where either stored or current
     ''' number selected is zero and the other is not but the deleted item does not change the states</remarks>
-    Friend Function CheckListSelectionChanged(ByRef List1 As AFTCheckedListBox, ByRef NumSelectedObjectsLocal As Integer, _
+    Friend Function CheckListSelectionChanged(ByRef List1 As RENVEVIACheckedListBox, ByRef NumSelectedObjectsLocal As Integer, _
      ByRef SelectedObjectsLocal() As Boolean) As Boolean
         Dim StateChanged As Boolean = False
         Dim Item As Integer
@@ -542,7 +542,7 @@ Partial Module CommonControls
     ''' <param name="NumLeadingSpaces">Number of leading spaces to display (default=4)</param>
     ''' <param name="ShowFullPath">Flag to control whether the full path is displayed or just the node name</param>
     ''' <remarks></remarks>
-    Friend Sub TransferTreeViewToListBox(ByRef LocalTVW As TreeView, ByRef LocalListBox As AFTListBox, _
+    Friend Sub TransferTreeViewToListBox(ByRef LocalTVW As TreeView, ByRef LocalListBox As RENVEVIAListBox, _
       Optional ByVal NumLeadingSpaces As Integer = 4, Optional ByVal ShowFullPath As Boolean = False)
 
         Dim node As Integer                                                     'COUNTER OF FIRST RECORD
@@ -561,9 +561,9 @@ Partial Module CommonControls
             CurrentNode = LocalTVW.Nodes(node)
             If CurrentNode.Parent Is Nothing Then
                 If ShowFullPath Then
-                    LocalListBox.AFTListAdd(LocalTVW.Nodes(node).FullPath, -1)
+                    LocalListBox.RENVEVIAListAdd(LocalTVW.Nodes(node).FullPath, -1)
                 Else
-                    LocalListBox.AFTListAdd(LocalTVW.Nodes(node).Text, -1)
+                    LocalListBox.RENVEVIAListAdd(LocalTVW.Nodes(node).Text, -1)
                 End If
                 FillBranch(CurrentNode, LocalListBox, IndentLevel, NumLeadingSpaces, ShowFullPath)
             End If

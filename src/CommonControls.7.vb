@@ -275,7 +275,7 @@ err_heading:
                     ' This compares the untrimmed argument, while the search above trimmed its own
                     ' copy. Unit indexes run from 1 to NumUnits.
                     If .UnitType(i).Name = ComboBox_Text And .UnitType(i).Status = v.UnitStatusType.Inactive Then
-                        ErrorProvider.Icon = System.Drawing.Icon.FromHandle(My.Resources.renvevia16_warning_blueTriangle.GetHicon)
+                        ErrorProvider.Icon = System.Drawing.Icon.FromHandle(My.Resources.aft16_warning_blueTriangle.GetHicon)
                         ' A negative padding draws the icon over the right side of the combo
                         ' instead of beside it.
                         ErrorProvider.SetIconPadding(Combo, -35)

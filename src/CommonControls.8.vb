@@ -25,7 +25,7 @@ Partial Module CommonControls
         If EXE_Mode Then On Error Resume Next
         ' Null or empty text becomes "" so the Trim and IndexOf calls below never see Nothing.
         ComboBox_Text = If(String.IsNullOrEmpty(ComboBox_Text), "", ComboBox_Text.Trim)
-        index = Combo.AFTListGetIndex(ComboBox_Text)
+        index = Combo.RENVEVIAListGetIndex(ComboBox_Text)
         If index >= 0 Then
             Return index
         Else
@@ -53,7 +53,7 @@ Partial Module CommonControls
     ''' copies junction selection. Other values change nothing. The list is hidden during the loop
     ''' so it is not redrawn once per item.
     ''' </summary>
-    Public Sub ListSelect(Setting As Integer, ByRef List1 As AFTListBox, Optional ByRef ItemDataIsObjIndex As Boolean = True)
+    Public Sub ListSelect(Setting As Integer, ByRef List1 As RENVEVIAListBox, Optional ByRef ItemDataIsObjIndex As Boolean = True)
         'Setting = is the True/False to select all items in the listbox
         'List1 = AFTListBox name
         Dim i As Integer, objindex As Integer
@@ -93,7 +93,7 @@ Partial Module CommonControls
     ''' Uses the same Setting values as the list box version, but it checks items instead of
     ''' selecting them.
     ''' </summary>
-    Public Sub ListSelect(Setting As Integer, ByRef List1 As AFTCheckedListBox, Optional ByRef ItemDataIsObjIndex As Boolean = True)
+    Public Sub ListSelect(Setting As Integer, ByRef List1 As RENVEVIACheckedListBox, Optional ByRef ItemDataIsObjIndex As Boolean = True)
         'Setting = is the True/False to select all items in the listbox
         'List1 = AFTCheckedListBox name
         Dim i As Integer, objindex As Integer
@@ -469,7 +469,7 @@ Partial Module CommonControls
         Next frmIdx
     End Function
 
-    Friend Function IsAtleastOneItemChecked(ByRef LocalList As AFTCheckedListBox) As Boolean
+    Friend Function IsAtleastOneItemChecked(ByRef LocalList As RENVEVIACheckedListBox) As Boolean
         'This routine checks to see if at least one item is checked and returns true. 
         If EXE_Mode Then On Error Resume Next
         IsAtleastOneItemChecked = False

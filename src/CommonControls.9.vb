@@ -27,7 +27,7 @@ Partial Module CommonControls
     ''' <param name="NewText"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend Function ListItemDataIsSelected(ByRef List1 As AFTListBox, Optional ByRef Item1 As Integer = 0,
+    Friend Function ListItemDataIsSelected(ByRef List1 As RENVEVIAListBox, Optional ByRef Item1 As Integer = 0,
                                            Optional ByRef NewText As String = "") As Boolean
         Dim ret As Boolean = False
 
@@ -65,14 +65,14 @@ Partial Module CommonControls
                                  ByRef NewText As String) As Boolean
         Dim ret As Boolean = False
         ' Any other control type returns False.
-        If TypeOf ListCombo1 Is AFTListBox Then
-            Dim ListLocal As AFTListBox = DirectCast(ListCombo1, AFTListBox)
+        If TypeOf ListCombo1 Is RENVEVIAListBox Then
+            Dim ListLocal As RENVEVIAListBox = DirectCast(ListCombo1, RENVEVIAListBox)
             If Find_ListBox_ListIndex(ListLocal, NewText, False, False) > -1 Then ret = True
-        ElseIf TypeOf ListCombo1 Is AFTCheckedListBox Then
-            Dim ListLocal As AFTCheckedListBox = DirectCast(ListCombo1, AFTCheckedListBox)
+        ElseIf TypeOf ListCombo1 Is RENVEVIACheckedListBox Then
+            Dim ListLocal As RENVEVIACheckedListBox = DirectCast(ListCombo1, RENVEVIACheckedListBox)
             If Find_ListBox_ListIndex(ListLocal, NewText, False, False) > -1 Then ret = True
-        ElseIf TypeOf ListCombo1 Is AFTComboBox Then
-            Dim ComboLocal As AFTComboBox = DirectCast(ListCombo1, AFTComboBox)
+        ElseIf TypeOf ListCombo1 Is RENVEVIAComboBox Then
+            Dim ComboLocal As RENVEVIAComboBox = DirectCast(ListCombo1, RENVEVIAComboBox)
             If Find_ComboBox_ListIndex(ComboLocal, NewText, False, False) > -1 Then ret = True
         End If
         Return ret
@@ -85,7 +85,7 @@ Partial Module CommonControls
     ''' <param name="ItemData1"></param>
     ''' <param name="SelectState"></param>
     ''' <remarks></remarks>
-    Friend Sub SelectItemInList(ByRef List1 As AFTListBox, Optional ByRef NewText As String = "",
+    Friend Sub SelectItemInList(ByRef List1 As RENVEVIAListBox, Optional ByRef NewText As String = "",
                                 Optional ByRef ItemData1 As Integer = 0, Optional ByRef SelectState As Boolean = True)
         Dim ListIndex As Integer
 
@@ -100,7 +100,7 @@ Partial Module CommonControls
         If ListIndex >= 0 Then List1.SetSelected(ListIndex, SelectState)
 
     End Sub
-    Friend Sub SelectItemInList(ByRef List1 As AFTCheckedListBox, Optional ByRef NewText As String = "",
+    Friend Sub SelectItemInList(ByRef List1 As RENVEVIACheckedListBox, Optional ByRef NewText As String = "",
         Optional ByRef ItemData1 As Integer = 0, Optional ByRef SelectState As Boolean = True)
         Dim ListIndex As Integer
 
@@ -108,12 +108,12 @@ Partial Module CommonControls
             ListIndex = Find_ListBox_ListIndex(List1, NewText, False, False)
         Else
             ' The checked list box looks up item data through its own AFTListGetIndex.
-            ListIndex = List1.AFTListGetIndex(ItemData1)
+            ListIndex = List1.RENVEVIAListGetIndex(ItemData1)
         End If
         If ListIndex >= 0 Then List1.SetSelected(ListIndex, SelectState)
     End Sub
     '/ Clear select a list box
-    Friend Sub ClearListBoxSelections(ByRef List1 As AFTCheckedListBox, Optional ByRef State As Boolean = False)
+    Friend Sub ClearListBoxSelections(ByRef List1 As RENVEVIACheckedListBox, Optional ByRef State As Boolean = False)
         Dim Index As Integer
         With List1
             ' Despite the name, passing State True selects every item.
@@ -122,7 +122,7 @@ Partial Module CommonControls
             Next
         End With
     End Sub
-    Friend Sub ClearListBoxSelections(ByRef List1 As AFTListBox, Optional ByRef State As Boolean = False)
+    Friend Sub ClearListBoxSelections(ByRef List1 As RENVEVIAListBox, Optional ByRef State As Boolean = False)
         Dim Index As Integer
         With List1
             For Index = 0 To .Items.Count - 1
@@ -228,7 +228,7 @@ Partial Module CommonControls
     ''' <param name="LeadingText">Text placed in front of each number</param>
     ''' <param name="ClearList"></param>
     ''' <remarks></remarks>
-    Friend Sub FillComboNumbers(ByRef Combo1 As AFTComboBox, ByRef StartNumber As Integer, ByRef EndNumber As Integer,
+    Friend Sub FillComboNumbers(ByRef Combo1 As RENVEVIAComboBox, ByRef StartNumber As Integer, ByRef EndNumber As Integer,
             Optional ByRef Increment As Integer = 1, Optional ByRef LeadingText As String = "",
             Optional ByRef ClearList As Boolean = True)
         Dim Number As Integer
@@ -247,7 +247,7 @@ Partial Module CommonControls
             For Number = StartNumber To EndNumber Step Increment
                 ' Every item gets the value -1. Use FillComboNumbersValue when the number
                 ' itself is needed as the value.
-                .AFTListAdd(Prefix & CommonStrings.ToSTR(Number), -1)
+                .RENVEVIAListAdd(Prefix & CommonStrings.ToSTR(Number), -1)
             Next
             .BindEnd()
             ' The first item is selected even when ClearList is False and items were already
@@ -266,7 +266,7 @@ Partial Module CommonControls
     ''' <param name="LeadingText">Text placed in front of each number</param>
     ''' <param name="ClearList"></param>
     ''' <remarks></remarks>
-    Friend Sub FillComboNumbersValue(ByRef Combo1 As AFTComboBox, ByRef StartNumber As Integer, ByRef EndNumber As Integer,
+    Friend Sub FillComboNumbersValue(ByRef Combo1 As RENVEVIAComboBox, ByRef StartNumber As Integer, ByRef EndNumber As Integer,
             Optional ByRef Increment As Integer = 1, Optional ByRef LeadingText As String = "",
             Optional ByRef ClearList As Boolean = True)
         Dim Number As Integer
@@ -282,7 +282,7 @@ Partial Module CommonControls
             For Number = StartNumber To EndNumber Step Increment
                 ' The number is stored as the item value, so a caller can read it back without
                 ' parsing the leading text.
-                .AFTListAdd(Prefix & CommonStrings.ToSTR(Number), Number)
+                .RENVEVIAListAdd(Prefix & CommonStrings.ToSTR(Number), Number)
             Next
             .BindEnd()
             If .Items.Count > 0 Then .SelectedIndex = 0
@@ -296,7 +296,7 @@ Partial Module CommonControls
     ''' <param name="TextString">Text to find in the list, do not use value</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend Function ListItemAlreadyExists(ByRef List1 As AFTListBox, ByRef TextString As String) As Boolean
+    Friend Function ListItemAlreadyExists(ByRef List1 As RENVEVIAListBox, ByRef TextString As String) As Boolean
         Dim ret As Boolean = False
         With List1
             ' Compares names only, and stops at the first match.
@@ -332,7 +332,7 @@ Partial Module CommonControls
         List1.Items.AddRange(ParseArray.ToArray)
     End Sub
 
-    Friend Sub AddStringArrayToListBox(ByRef List1 As AFTListBox,
+    Friend Sub AddStringArrayToListBox(ByRef List1 As RENVEVIAListBox,
         ByRef InString As String, Optional ByRef AllowBlankLines As Boolean = True)
         Dim workString As String = InString
         ' InString must not be Nothing here, unlike the _NotAFT version.
@@ -340,7 +340,7 @@ Partial Module CommonControls
         While i <> -1
             Dim s As String = workString.Substring(0, i)
             If AllowBlankLines Or Not String.IsNullOrWhiteSpace(s) Then
-                List1.AFTListAdd(s, -1)
+                List1.RENVEVIAListAdd(s, -1)
             End If
             ' i + 2 covers the line just added plus the two-character vbCrLf.
             workString = CommonStrings.RightX(workString, i + 2)
@@ -349,7 +349,7 @@ Partial Module CommonControls
         ' Text after the last vbCrLf is added as a final item. A trailing vbCrLf therefore
         ' adds an empty item when blank lines are allowed.
         If AllowBlankLines Or Not String.IsNullOrWhiteSpace(workString) Then
-            List1.AFTListAdd(workString, -1)
+            List1.RENVEVIAListAdd(workString, -1)
         End If
     End Sub
 
@@ -407,7 +407,7 @@ Partial Module CommonControls
         Return ret
     End Function
 
-    Friend Function GetSelectedItemDataList(List1 As AFTCheckedListBox) As Integer
+    Friend Function GetSelectedItemDataList(List1 As RENVEVIACheckedListBox) As Integer
         With List1
 
             ' Returns 0 when nothing is selected. This is indistinguishable from a selected
@@ -420,7 +420,7 @@ Partial Module CommonControls
         End With
 
     End Function
-    Friend Sub RemoveListBoxUnselectedItems(List1 As AFTCheckedListBox)
+    Friend Sub RemoveListBoxUnselectedItems(List1 As RENVEVIACheckedListBox)
         Dim NewList = New List(Of AFTListItem)
         ' Copies of the checked items are taken first because the list is rebuilt between
         ' BindStart and BindEnd from NewList only.
@@ -429,7 +429,7 @@ Partial Module CommonControls
         Next
         List1.BindStart()
         For Each item As AFTListItem In NewList
-            List1.AFTList.Add(New AFTListItem(item.Name, item.Value))
+            List1.RENVEVIAList.Add(New AFTListItem(item.Name, item.Value))
         Next
         List1.BindEnd()
         ' Every item that survives was checked before, so all items are checked again after
@@ -479,7 +479,7 @@ Partial Module CommonControls
     ''' <param name="ListLocal"></param>
     ''' <param name="ItemArray"></param>
     ''' <remarks></remarks>
-    Friend Sub SelectItemsInListfromListOfAFTITems(ByRef ListLocal As AFTCheckedListBox, ByRef ItemArray As List(Of AFTListItem))
+    Friend Sub SelectItemsInListfromListOfAFTITems(ByRef ListLocal As RENVEVIACheckedListBox, ByRef ItemArray As List(Of AFTListItem))
         Dim BoxIndex As Integer
 
         With ListLocal
@@ -505,7 +505,7 @@ Partial Module CommonControls
     ''' <param name="NumItemArray">Number of items in the array to look at All of them</param>
     ''' <param name="AllowSelectNonPositiveItemData">True = allows select of -1, -2, or 0 in data array records</param>
     ''' <remarks></remarks>
-    Friend Sub SelectItemsInListFromArray(ByRef ListLocal As AFTCheckedListBox, ByRef ItemArray() As Integer, ByRef NumItemArray As Integer, Optional ByRef AllowSelectNonPositiveItemData As Boolean = False)
+    Friend Sub SelectItemsInListFromArray(ByRef ListLocal As RENVEVIACheckedListBox, ByRef ItemArray() As Integer, ByRef NumItemArray As Integer, Optional ByRef AllowSelectNonPositiveItemData As Boolean = False)
         Dim Index, ListBoxIndex As Integer
 
         With ListLocal
@@ -518,7 +518,7 @@ Partial Module CommonControls
                     ' Values of 0 or less are skipped unless AllowSelectNonPositiveItemData is
                     ' True.
                     If ItemArray(Index) > 0 Or AllowSelectNonPositiveItemData Then
-                        ListBoxIndex = ListLocal.AFTListGetIndex(ItemArray(Index))
+                        ListBoxIndex = ListLocal.RENVEVIAListGetIndex(ItemArray(Index))
                         If ListBoxIndex >= 0 Then .SetItemChecked(ListBoxIndex, True)
                     End If
                 Next
@@ -537,7 +537,7 @@ Partial Module CommonControls
     ''' <param name="SetEnable">False = default (no change to enable state)
     ''' True = setenable = State</param>
     ''' <remarks></remarks>
-    Friend Sub EnableListBox(ByRef List1 As AFTListBox, ByRef State As Boolean,
+    Friend Sub EnableListBox(ByRef List1 As RENVEVIAListBox, ByRef State As Boolean,
                 Optional ByRef SetEnable As Boolean = False, Optional ByRef ClearText As Boolean = False)
 
         With List1
@@ -559,7 +559,7 @@ Partial Module CommonControls
             End If
         End With
     End Sub
-    Friend Sub SortListBox(ByRef List1 As AFTCheckedListBox)
+    Friend Sub SortListBox(ByRef List1 As RENVEVIACheckedListBox)
         Dim Index, Entries As Integer
         With List1
             ' A list with 0 or 1 items is left as it is.
@@ -582,7 +582,7 @@ Partial Module CommonControls
                 .BindStart()
                 ' Fill List with sorted information
                 For Index = 1 To Entries
-                    .AFTListAdd(Descriptions(Index), Data(Index))
+                    .RENVEVIAListAdd(Descriptions(Index), Data(Index))
                 Next
                 .BindEnd()
             End If
@@ -622,12 +622,12 @@ Partial Module CommonControls
         End If
         Return ResultString
     End Function
-    Friend Function BuildSelectedItemCountDescription(ByRef ListLocal As AFTCheckedListBox,
+    Friend Function BuildSelectedItemCountDescription(ByRef ListLocal As RENVEVIACheckedListBox,
             Optional ByRef NumTotal As Integer = 0, Optional ByRef PreText As String = "Selected:") As String
         Dim NumSelected As Integer = ListLocal.CheckedItems.Count
         Dim NumLoaded As Integer
         ' With no AFTList bound, NumLoaded stays 0.
-        If ListLocal.AFTList IsNot Nothing Then NumLoaded = ListLocal.Items.Count
+        If ListLocal.RENVEVIAList IsNot Nothing Then NumLoaded = ListLocal.Items.Count
 
         Dim Result As String = CommonStrings.ToSTR(NumSelected) & " of " & CommonStrings.ToSTR(NumLoaded)
 
@@ -655,10 +655,10 @@ Partial Module CommonControls
     End Function
 
 
-    Friend Sub DisableTabs(ByVal ts As AFTTab)
+    Friend Sub DisableTabs(ByVal ts As RENVEVIATab)
     End Sub
-    Public Sub SetControlBorders(ByVal dt As AFTTab, Optional ExtraPadOnHeaderRow As Integer = 0)
-        For Each tp As AFTTabPage In dt.TabPages
+    Public Sub SetControlBorders(ByVal dt As RENVEVIATab, Optional ExtraPadOnHeaderRow As Integer = 0)
+        For Each tp As RENVEVIATabPage In dt.TabPages
             tp.Padding = New Padding(8)
             ' Only direct children of each tab page are styled; controls inside nested
             ' containers are not touched.
@@ -671,8 +671,8 @@ Partial Module CommonControls
                     ' of the fitted height.
                     If ExtraPadOnHeaderRow > 0 Then DirectCast(ctrl, C1FlexGridClassic).RowHeight(0) += ExtraPadOnHeaderRow
                 End If
-                If TypeOf ctrl Is AFTListBox Then
-                    DirectCast(ctrl, AFTListBox).BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+                If TypeOf ctrl Is RENVEVIAListBox Then
+                    DirectCast(ctrl, RENVEVIAListBox).BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 End If
 
             Next

@@ -47,7 +47,7 @@ Module CommonFiles
     ''' <param name="FilePathName">Full path of file name</param>
     ''' <param name="Overwrite">Only set to true to clear the file of other text</param>
     ''' <remarks></remarks>
-    Friend Sub WriteListToFile(ByRef List1 As AFTListBox, ByRef FilePathName As String, Optional ByRef Overwrite As Boolean = False)
+    Friend Sub WriteListToFile(ByRef List1 As RENVEVIAListBox, ByRef FilePathName As String, Optional ByRef Overwrite As Boolean = False)
         Dim i As Integer
         Dim sFileNum As Integer
         ' One line per item Name, then a blank line, so repeated appends to the same file leave a
@@ -59,8 +59,8 @@ Module CommonFiles
             FileOpen(sFileNum, FilePathName, OpenMode.Append)
         End If
         With List1
-            For i = 0 To .AFTList.Count - 1
-                PrintLine(sFileNum, List1.AFTList.Item(i).Name)
+            For i = 0 To .RENVEVIAList.Count - 1
+                PrintLine(sFileNum, List1.RENVEVIAList.Item(i).Name)
             Next i
         End With
         PrintLine(sFileNum, "")

@@ -324,7 +324,7 @@ ErrHandler:
 			End If
 		Else 'handle text strings
 			If Not String.IsNullOrEmpty(InString) Then
-				If ToUpperRENVEVIA(InString).IndexOf("FALSE") >= 0 Then 'handle text
+				If ToUpperAFT(InString).IndexOf("FALSE") >= 0 Then 'handle text
 					CBoolean = False
 				Else
 					CBoolean = True

@@ -437,7 +437,7 @@ Partial Module ComponentData
 
     End Sub
 
-    Sub SetListIndexToUnits(ByRef ListBox As AFTComboBox, ByRef InputUnits As String)
+    Sub SetListIndexToUnits(ByRef ListBox As RENVEVIAComboBox, ByRef InputUnits As String)
 
         'find if listbox has a pressure unit, property name = InputUnits
         If Change_ComboBox_ListIndex(ListBox, InputUnits, False, False, False) Then Exit Sub

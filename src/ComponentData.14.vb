@@ -52,7 +52,7 @@ Partial Module ComponentData
                            If DBCustom_Mod.GetCustomFluidIndex(.FluidName) <> 0 AndAlso ComponentData.CustomFluidObj(DBCustom_Mod.GetCustomFluidIndex(.FluidName)).DBSourceNum <> 1 Then
                               PValue &= "User Library"
                            Else
-                              PValue &= GlobalDeclarations.RENVEVIAAppName & " Standard"
+                              PValue &= GlobalDeclarations.AFTAppName & " Standard"
                            End If
                         Case GlobalDeclarations.FluidTypeEnum.BayerLiquor
                            PValue &= "Bayer Liquor"

@@ -445,13 +445,13 @@ Partial Module ComponentData
 
     'Get number of pipes with the No Snap flag set
     Function GetNumRENVEVIAPipesNoSnap() As Integer
-        Dim RENVEVIAPipe As RENVEVIAView_Pipe
+        Dim AFTPipe As AFTView_Pipe
         Dim CountNonSnap As Integer
 
         ' Slot 0 is not counted, and every pipe from 1 to MaxPipeIndex must have a GoPipe.
         For n = 1 To MaxPipeIndex
-            RENVEVIAPipe = PipeObj(n).GoPipe
-            If RENVEVIAPipe.RENVEVIAPipe.NoSnap Then CountNonSnap += 1
+            AFTPipe = PipeObj(n).GoPipe
+            If AFTPipe.AFTPipe.NoSnap Then CountNonSnap += 1
         Next
 
         Return CountNonSnap

@@ -814,36 +814,36 @@ Partial Module ComponentData
             ' Errors are listed before the changes, separated by a rule of 50 equals signs.
             If ErrorCount > 0 Then
                 If .LST_Info.Items.Count > 0 Then 'Add a blank line if there are already lines in the listing
-                    .LST_Info.AFTListAdd(" ")
+                    .LST_Info.RENVEVIAListAdd(" ")
                 End If
                 If ErrorCount = 1 Then
-                    .LST_Info.AFTListAdd("The following error occurred processing the changes.")
+                    .LST_Info.RENVEVIAListAdd("The following error occurred processing the changes.")
                 Else
-                    .LST_Info.AFTListAdd("The following " & ToSTR(ErrorCount) & " ERROR(S) occurred processing the changes.")
+                    .LST_Info.RENVEVIAListAdd("The following " & ToSTR(ErrorCount) & " ERROR(S) occurred processing the changes.")
                 End If
-                .LST_Info.AFTListAdd(" ")
+                .LST_Info.RENVEVIAListAdd(" ")
                 For Row = 1 To ErrorCount
-                    .LST_Info.AFTListAdd(ErrorChangeLine(Row))
+                    .LST_Info.RENVEVIAListAdd(ErrorChangeLine(Row))
                 Next
             End If
             If .LST_Info.Items.Count > 0 Then 'Add a blank line if there are already lines in the listing
-                .LST_Info.AFTListAdd(" ")
-                .LST_Info.AFTListAdd(New String("="c, 50))
-                .LST_Info.AFTListAdd(" ")
+                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.RENVEVIAListAdd(New String("="c, 50))
+                .LST_Info.RENVEVIAListAdd(" ")
             End If
             ' Not CompCount > 1 covers both 0 and 1. With 0, the singular header is followed by
             ' the NONE line.
             If Not CompCount > 1 Then
-                .LST_Info.AFTListAdd("The following change was made.")
+                .LST_Info.RENVEVIAListAdd("The following change was made.")
             ElseIf CompCount > 1 Then
-                .LST_Info.AFTListAdd("The following " & ToSTR(CompCount) & " changes were made.")
+                .LST_Info.RENVEVIAListAdd("The following " & ToSTR(CompCount) & " changes were made.")
             End If
-            .LST_Info.AFTListAdd(" ")
+            .LST_Info.RENVEVIAListAdd(" ")
             If CompCount = 0 Then
-                .LST_Info.AFTListAdd("***** NONE *****")
+                .LST_Info.RENVEVIAListAdd("***** NONE *****")
             End If
             For Row = 1 To CompCount
-                .LST_Info.AFTListAdd(ComponentChangeLine(Row))
+                .LST_Info.RENVEVIAListAdd(ComponentChangeLine(Row))
             Next Row
             .ShowData(0, 0, True)
             System.Windows.Forms.Cursor.Current = Cursors.Default

@@ -151,10 +151,10 @@ Partial Module ComponentData
     Friend Sub SetGridHeaderColorDefaults(ByRef TempHeaderColor As System.Drawing.Color, ByRef TempFixedColor As System.Drawing.Color)
         'this just gets default colors, depending on the theme that the person has...
         Dim BeginBGColor As System.Drawing.Color, EndBGColor As System.Drawing.Color
-        Dim TempRend As RENVEVIAToolstripRendererSystem
+        Dim TempRend As AFTToolstripRendererSystem
         ' A new renderer is created on each call, so the colors match the theme in use at that
         ' moment.
-        TempRend = New RENVEVIAToolstripRendererSystem
+        TempRend = New AFTToolstripRendererSystem
         BeginBGColor = TempRend.ColorTable.ToolStripGradientBegin
         EndBGColor = TempRend.ColorTable.ToolStripGradientBegin
         TempHeaderColor = BeginBGColor

@@ -11,32 +11,8 @@ Imports C1.Win.C1FlexGrid.Classic
 #End If
 
 Partial Class ControlValve
-  Public ValveType As Integer
-  Public Stagnation As Integer 'notes if pressure control is static or stagnation; n/a for other modes
-  Public ControlValue As Single
-  Public ControlUnits As String
-  Private mvarTransientData() As RawDataSet
-  Private mvarRepeatTransient() As Integer
-  Public AbsoluteTime As Integer 'choose whether the transient data is anchor time invariant, otherwise, transient data defined relative to events
-  Private mvarEventParameter() As Integer 'stores first and second transient events
-  Public AlwaysControl As Boolean 'if set to true the pressures can go above or below the set point, used for analysis
-  Public UseDefaultFailureAction As Boolean
-  Public FailureActionInlet As Integer  'notes whether to open/close if setpoint is beyond achieving with given inlet pressure/outlet flow
-  Public FailureActionOutlet As Integer ' same, conditions downstream
-  Public LossType As Integer  'Notes the fully open loss type
-  Public CvKvFromTable As Integer
-  Public FullOpenLoss As Single 'Cv, Kv or K value
-  Public FullOpenXt As Single  'xT value
     'valve overrides allow the user to specify a condition which will induce a greater pressure drop than normal operation.
     'Using this feature is a way to query control valves for possible damage conditions due to pressure drops above what the controls can handle
-  Public OverrideFunction As cvoverrideFunctionEnum  'stores the type of override function 0 by default
-  Public OverrideValue As Single 'threshold value which when exceeded triggers the override function
-  Public OverrideUnits As String 'units of the threshold value
-
-  Private mvarOptimizeFlag As Integer
-  Private mvarNumConstraints As Integer 'number of constraints entered
-    Private mvarConstraintName() As String
-    Public ParentJctIndex As Integer
 
   Public Function FillJctTypeGrid(ByRef GEGrid As C1FlexGridClassic, ByRef Parent As JunctionCommon) As Object
 #If Not _MIDEVB6_ Then

@@ -227,7 +227,7 @@ Partial Class ControlValve_Form
             e.DrawCell()
 
             ' Draw an icon at the left of the cell.
-            e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, iconRectangle)
+            e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconRectangle)
 
         End If
     End Sub
@@ -352,7 +352,7 @@ Partial Class ControlValve_Form
                     E.DrawCell()
 
                     ' Draw an icon at the right of the cell.
-                    E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, iconRectangle)
+                    E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconRectangle)
 
                     Exit Sub
                 End If
@@ -383,7 +383,7 @@ Partial Class ControlValve_Form
                     E.DrawCell()
 
                     ' Draw an icon at the left of the cell.
-                    E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, iconRectangle)
+                    E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconRectangle)
 
                     Exit Sub
                 End If

@@ -47,12 +47,12 @@ Partial Friend Class ControlValve_Form
             Me.JumpToJctIndex = Value
         End Set
     End Property
-    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
-    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -118,7 +118,7 @@ Partial Friend Class ControlValve_Form
             Return CMB_ElevationUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -165,7 +165,7 @@ Partial Friend Class ControlValve_Form
     ''' <summary>
     ''' The shared routines' "specs" tab maps to TAB_Notes on this form.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As AFTTabPage Implements iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -273,9 +273,9 @@ Partial Friend Class ControlValve_Form
     ''' Like cOPT_ApplyTransientInfinitePipe, this creates a fresh control that is off the form on
     ''' every read, so base-area settings made through it do not persist.
     ''' </summary>
-    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
-            Return New AFTComboBox
+            Return New RENVEVIAComboBox
         End Get
     End Property
     ''' <summary>
@@ -337,11 +337,11 @@ Partial Friend Class ControlValve_Form
     End Property
 #End Region
 #Region "Interface Implementation: iCommonJunctionTransientForm"
-    Public ReadOnly Property cCMB_TransientModel() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
+    Public ReadOnly Property cCMB_TransientModel() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
         Get
             ' This creates a fresh combo box on every read, so a transient model chosen through it
             ' is not kept.
-            Return New AFTComboBox
+            Return New RENVEVIAComboBox
         End Get
     End Property
     ''' <summary>
@@ -390,7 +390,7 @@ Partial Friend Class ControlValve_Form
             Return OPT_StartTransient_DualSequential
         End Get
     End Property
-    Public ReadOnly Property cTAB_Event_FirstEvent() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -425,12 +425,12 @@ Partial Friend Class ControlValve_Form
             Return LBL_EventSecondObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
+    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
         Get
             Return CMB_EventParameter_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
+    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
         Get
             Return CMB_EventOperator_FirstEvent
         End Get
@@ -445,27 +445,27 @@ Partial Friend Class ControlValve_Form
             Return CMB_EventValueUnits_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
         Get
             Return CMB_EventFirstObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
         Get
             Return CMB_EventFirstLocation_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
         Get
             Return CMB_EventSecondObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
         Get
             Return CMB_EventSecondLocation_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cTAB_Event_SecondEvent() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -500,12 +500,12 @@ Partial Friend Class ControlValve_Form
             Return LBL_EventSecondObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
+    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
         Get
             Return CMB_EventParameter_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
+    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
         Get
             Return CMB_EventOperator_SecondEvent
         End Get
@@ -520,22 +520,22 @@ Partial Friend Class ControlValve_Form
             Return CMB_EventValueUnits_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
         Get
             Return CMB_EventFirstObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
         Get
             Return CMB_EventFirstLocation_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
         Get
             Return CMB_EventSecondObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
         Get
             Return CMB_EventSecondLocation_SecondEvent
         End Get
@@ -554,7 +554,7 @@ Partial Friend Class ControlValve_Form
     ''' The generic "TransientData" names map to this form's "ControlTransientData" controls. The
     ''' shared routines know only the generic names.
     ''' </summary>
-    Public ReadOnly Property cTAB_TransientData_FirstTransient() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             Return TAB_ControlTransientData_FirstTransient
         End Get
@@ -589,7 +589,7 @@ Partial Friend Class ControlValve_Form
             Return CHK_RepeatControlTransient_FirstTransient
         End Get
     End Property
-    Public ReadOnly Property cTAB_TransientData_SecondTransient() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             Return TAB_ControlTransientData_SecondTransient
         End Get
@@ -638,7 +638,7 @@ Partial Friend Class ControlValve_Form
     ''' The closing tab, panel, grid and buttons from here to cBTN_ShowFailureGraph_ClosingTransient
     ''' must all refer to the closing-transient controls.
     ''' </summary>
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
             Return TAB_FailureTransientData_ClosingTransient
         End Get
@@ -667,7 +667,7 @@ Partial Friend Class ControlValve_Form
     ''' The opening tab, panel, grid and buttons from here onward must all refer to the
     ''' opening-transient controls.
     ''' </summary>
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
             Return TAB_FailureTransientData_OpeningTransient
         End Get

@@ -113,7 +113,7 @@ Partial Friend Class ControlValve_Form
 			TAB_Sizing.TabVisible = False
 		End If
 
-		SetTabStopsInAFTListBox(LST_CostsInfo, {50})
+		SetTabStopsInRENVEVIAListBox(LST_CostsInfo, {50})
 
 		' At complexity level 100 or above, optional features are hidden.
 		If ComplexityLevel < 100 Then
@@ -345,7 +345,7 @@ Partial Friend Class ControlValve_Form
 						' when it is >= 2. With a single event start, the second event's stored
 						' values are left unchanged.
 						If (indexpass = 0 And .AbsoluteTime >= 1) Or (indexpass = 1 And .AbsoluteTime >= 2) Then
-							.EventParameter(CInt(indexpass)) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
+							.EventParameter(CInt(indexpass)) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
 							' Parameter 31 takes its condition from the multi-condition control
 							' kept in the frame's Tag. The operator is the current ID without its
 							' first character, so an ID of "M3" would give 3.
@@ -358,7 +358,7 @@ Partial Friend Class ControlValve_Form
 								.EventSecondLocation(indexpass) = NAINT
 								.EventSecondObject(indexpass) = NAINT
 							Else
-								.EventOperator(indexpass) = CMB_EventOperator_FirstEvent.AFTListSelectedValue
+								.EventOperator(indexpass) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
 								' An empty value box stores 0 with units "None" rather than
 								' leaving the old value.
 								If String.IsNullOrEmpty(TXT_EventValue_FirstEvent.Text) = False Then
@@ -370,15 +370,15 @@ Partial Friend Class ControlValve_Form
 								End If
 								' Location and object are only overwritten when the combo index is
 								' above NAINT. Otherwise the model keeps its prior setting.
-								If CMB_EventFirstLocation_FirstEvent.SelectedIndex > NAINT Then .EventFirstLocation(indexpass) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
-								If CMB_EventFirstObject_FirstEvent.SelectedIndex > NAINT Then .EventFirstObject(indexpass) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
-								If CMB_EventSecondLocation_FirstEvent.SelectedIndex > NAINT Then .EventSecondLocation(indexpass) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
-								If CMB_EventSecondObject_FirstEvent.SelectedIndex > NAINT Then .EventSecondObject(indexpass) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
+								If CMB_EventFirstLocation_FirstEvent.SelectedIndex > NAINT Then .EventFirstLocation(indexpass) = CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
+								If CMB_EventFirstObject_FirstEvent.SelectedIndex > NAINT Then .EventFirstObject(indexpass) = CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
+								If CMB_EventSecondLocation_FirstEvent.SelectedIndex > NAINT Then .EventSecondLocation(indexpass) = CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
+								If CMB_EventSecondObject_FirstEvent.SelectedIndex > NAINT Then .EventSecondObject(indexpass) = CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
 							End If
 						End If
 					Case 1
 						If (indexpass = 0 And .AbsoluteTime >= 1) Or (indexpass = 1 And .AbsoluteTime >= 2) Then
-							.EventParameter(CInt(indexpass)) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
+							.EventParameter(CInt(indexpass)) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
 							If .EventParameter(indexpass) = 31 Then
 								.EventOperator(indexpass) = CInteger(CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1), False)
 								'as a backup, also set value units to time and 1st and 2nd locationand objects to the 0 element of the locations and objects arrays
@@ -388,7 +388,7 @@ Partial Friend Class ControlValve_Form
 								.EventSecondLocation(indexpass) = NAINT
 								.EventSecondObject(indexpass) = NAINT
 							Else
-								.EventOperator(indexpass) = CMB_EventOperator_SecondEvent.AFTListSelectedValue
+								.EventOperator(indexpass) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
 								If String.IsNullOrEmpty(TXT_EventValue_SecondEvent.Text) = False Then
 									.EventValue(indexpass) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
 									.EventValueUnits(indexpass) = CMB_EventValueUnits_SecondEvent.Text.Trim
@@ -397,10 +397,10 @@ Partial Friend Class ControlValve_Form
 									.EventValueUnits(indexpass) = "None"
 								End If
 
-								If CMB_EventFirstLocation_SecondEvent.SelectedIndex > NAINT Then .EventFirstLocation(indexpass) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
-								If CMB_EventFirstObject_SecondEvent.SelectedIndex > NAINT Then .EventFirstObject(indexpass) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
-								If CMB_EventSecondLocation_SecondEvent.SelectedIndex > NAINT Then .EventSecondLocation(indexpass) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
-								If CMB_EventSecondObject_SecondEvent.SelectedIndex > NAINT Then .EventSecondObject(indexpass) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
+								If CMB_EventFirstLocation_SecondEvent.SelectedIndex > NAINT Then .EventFirstLocation(indexpass) = CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
+								If CMB_EventFirstObject_SecondEvent.SelectedIndex > NAINT Then .EventFirstObject(indexpass) = CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
+								If CMB_EventSecondLocation_SecondEvent.SelectedIndex > NAINT Then .EventSecondLocation(indexpass) = CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
+								If CMB_EventSecondObject_SecondEvent.SelectedIndex > NAINT Then .EventSecondObject(indexpass) = CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
 							End If
 						End If
 				End Select

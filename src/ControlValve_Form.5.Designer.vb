@@ -96,7 +96,7 @@ Partial Class ControlValve_Form
 		Me.TAB_FailureTransientData = New RENVEVIATab
 		Me.TAB_FailureTransientData_ClosingTransient = New RENVEVIATabPage
 		Me.FRM_FailureTransientTab_ClosingTransient = New System.Windows.Forms.Panel
-		Me.BTN_EditFailureTransGrid_ClosingTransient = New RENVEVIAButtonSplit
+		Me.BTN_EditFailureTransGrid_ClosingTransient = New AFTButtonSplit
 		Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
 		Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
 		Me.mClear = New System.Windows.Forms.ToolStripMenuItem
@@ -112,7 +112,7 @@ Partial Class ControlValve_Form
 		Me.GRD_FailureTransientData_ClosingTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.TAB_FailureTransientData_OpeningTransient = New RENVEVIATabPage
 		Me.FRM_FailureTransientTab_OpeningTransient = New System.Windows.Forms.Panel
-		Me.BTN_EditFailureTransGrid_OpeningTransient = New RENVEVIAButtonSplit
+		Me.BTN_EditFailureTransGrid_OpeningTransient = New AFTButtonSplit
 		Me.BTN_ShowFailureGraph_OpeningTransient = New System.Windows.Forms.Button
 		Me.GRD_FailureTransientData_OpeningTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.OPT_AbsoluteTransientFailure_Relative = New System.Windows.Forms.RadioButton
@@ -128,13 +128,13 @@ Partial Class ControlValve_Form
 		Me.TAB_ControlTransientData = New RENVEVIATab
 		Me.TAB_ControlTransientData_FirstTransient = New RENVEVIATabPage
 		Me.FRM_ControlTransientTab_FirstTransient = New System.Windows.Forms.Panel
-		Me.BTN_EditControlTransGrid_FirstTransient = New RENVEVIAButtonSplit
+		Me.BTN_EditControlTransGrid_FirstTransient = New AFTButtonSplit
 		Me.CHK_RepeatControlTransient_FirstTransient = New System.Windows.Forms.CheckBox
 		Me.BTN_ShowControlGraph_FirstTransient = New System.Windows.Forms.Button
 		Me.GRD_ControlTransientData_FirstTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.TAB_ControlTransientData_SecondTransient = New RENVEVIATabPage
 		Me.FRM_ControlTransientTab_SecondTransient = New System.Windows.Forms.Panel
-		Me.BTN_EditControlTransGrid_SecondTransient = New RENVEVIAButtonSplit
+		Me.BTN_EditControlTransGrid_SecondTransient = New AFTButtonSplit
 		Me.BTN_ShowControlGraph_SecondTransient = New System.Windows.Forms.Button
 		Me.CHK_RepeatControlTransient_SecondTransient = New System.Windows.Forms.CheckBox
 		Me.GRD_ControlTransientData_SecondTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -181,7 +181,7 @@ Partial Class ControlValve_Form
 		Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
 		Me.LBL_LayersInfoHelp = New System.Windows.Forms.LinkLabel
 		Me.FRM_OpenPct = New System.Windows.Forms.GroupBox
-		Me.BTN_EditLossGrid = New RENVEVIAButtonSplit
+		Me.BTN_EditLossGrid = New AFTButtonSplit
 		Me.BTN_CreateCvOpenPct = New System.Windows.Forms.Button
 		Me.CMB_AutofillGrid = New RENVEVIAComboBox
 		Me.BTN_AutofillGrid = New System.Windows.Forms.Button
@@ -362,7 +362,7 @@ Partial Class ControlValve_Form
 		Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(674, 7)
 		Me.BTN_OK.Name = "BTN_OK"
@@ -539,7 +539,7 @@ Partial Class ControlValve_Form
 		Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+		Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
 		Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Jump.Location = New System.Drawing.Point(674, 63)
 		Me.BTN_Jump.Name = "BTN_Jump"
@@ -555,7 +555,7 @@ Partial Class ControlValve_Form
 		Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(674, 35)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -570,7 +570,7 @@ Partial Class ControlValve_Form
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(674, 91)
 		Me.BTN_Help.Name = "BTN_Help"

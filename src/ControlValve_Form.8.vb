@@ -358,13 +358,13 @@ Partial Friend Class ControlValve_Form
                     If i = 0 And CVData.AbsoluteTime >= ControlTime.SingleEvent Or i = 1 And CVData.AbsoluteTime >= ControlTime.Cyclic Then
                         LoadEventsinCombo(CMB_EventParameter_FirstEvent)
                         If CVData.EventParameter(i) >= 0 Then
-                            Index = CMB_EventParameter_FirstEvent.AFTListGetIndex(CVData.EventParameter(i))
+                            Index = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(CVData.EventParameter(i))
                             If Index >= 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = Index
                             ' Parameter index 0 is the multi-condition entry. Its ID is "M" plus
                             ' the operator as three digits, so operator 7 gives "M007". The tab's
                             ' Tag must hold a TransEventMultiCondition_UC or the CType throws.
                             If Index = 0 Then CType(FRM_EventTab_FirstEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(CVData.EventOperator(i), "000")
-                            Index = CMB_EventOperator_FirstEvent.AFTListGetIndex(CVData.EventOperator(i))
+                            Index = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(CVData.EventOperator(i))
                             ' Index now holds the operator's list position. For parameters other
                             ' than the three valve-percent types, an Onset operator or one not in
                             ' the list clears the operator and flags the value as undefined.
@@ -378,13 +378,13 @@ Partial Friend Class ControlValve_Form
                             ' The event value is filled only when its stored units are in the
                             ' combo.
                             If Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, CVData.EventValueUnits(i), False, False, False) Then TXT_EventValue_FirstEvent.Text = ToSTR(CVData.EventValue(i))
-                            Index = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(CVData.EventFirstLocation(i))
+                            Index = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(CVData.EventFirstLocation(i))
                             If Index >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = Index
-                            Index = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(CVData.EventFirstObject(i))
+                            Index = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(CVData.EventFirstObject(i))
                             If Index >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = Index
-                            Index = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(CVData.EventSecondLocation(i))
+                            Index = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(CVData.EventSecondLocation(i))
                             If Index >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = Index
-                            Index = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(CVData.EventSecondObject(i))
+                            Index = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(CVData.EventSecondObject(i))
                             If Index >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = Index
                         End If
                     End If
@@ -393,10 +393,10 @@ Partial Friend Class ControlValve_Form
                     If i = 0 And CVData.AbsoluteTime >= ControlTime.SingleEvent Or i = 1 And CVData.AbsoluteTime >= ControlTime.Cyclic Then
                         LoadEventsinCombo(CMB_EventParameter_SecondEvent)
                         If CVData.EventParameter(i) >= 0 Then
-                            Index = CMB_EventParameter_SecondEvent.AFTListGetIndex(CVData.EventParameter(i))
+                            Index = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(CVData.EventParameter(i))
                             If Index >= 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = Index
                             If Index = 0 Then CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(CVData.EventOperator(i), "000")
-                            Index = CMB_EventOperator_SecondEvent.AFTListGetIndex(CVData.EventOperator(i))
+                            Index = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(CVData.EventOperator(i))
                             If CVData.EventParameter(i) <> ConditionType.ValveOpenPct And CVData.EventParameter(i) <> ConditionType.ValveAreaPct And CVData.EventParameter(i) <> ConditionType.ValveFlowPct And (CVData.EventOperator(i) = ConditionOperator.Onset Or Index = -1) Then
                                 CMB_EventOperator_SecondEvent.ResetText()
                                 CMB_EventOperator_SecondEvent.SelectedIndex = -1
@@ -405,13 +405,13 @@ Partial Friend Class ControlValve_Form
                                 If Index >= 0 Then CMB_EventOperator_SecondEvent.SelectedIndex = Index
                             End If
                             If Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, CVData.EventValueUnits(i), False, False, False) Then TXT_EventValue_SecondEvent.Text = ToSTR(CVData.EventValue(i))
-                            Index = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(CVData.EventFirstLocation(i))
+                            Index = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(CVData.EventFirstLocation(i))
                             If Index >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = Index
-                            Index = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(CVData.EventFirstObject(i))
+                            Index = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(CVData.EventFirstObject(i))
                             If Index >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = Index
-                            Index = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(CVData.EventSecondLocation(i))
+                            Index = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(CVData.EventSecondLocation(i))
                             If Index >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = Index
-                            Index = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(CVData.EventSecondObject(i))
+                            Index = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(CVData.EventSecondObject(i))
                             If Index >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = Index
                         End If
                     End If

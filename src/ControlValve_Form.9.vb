@@ -107,7 +107,7 @@ Partial Friend Class ControlValve_Form
         ' The parent entry is inserted at the top of Same As, and the selection is cleared so
         ' parent data is not applied just by loading.
         If answer > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", answer)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", answer)
             CMB_SameAs.SelectedIndex = -1
         End If
 
@@ -156,7 +156,7 @@ Partial Friend Class ControlValve_Form
 
         With LST_Undefined
             ' Any selection is cleared at once, so this list only displays items.
-            If .AFTList.Count > 0 Then
+            If .RENVEVIAList.Count > 0 Then
                 .SelectedIndex = -1
             End If
         End With
@@ -345,7 +345,7 @@ Partial Friend Class ControlValve_Form
         If UseControlValveOverrides Then
             '================================
             'Override Function
-            MyValveData.OverrideFunction = CType(CMB_OverrideFunction.AFTListSelectedValue, cvoverrideFunctionEnum)
+            MyValveData.OverrideFunction = CType(CMB_OverrideFunction.RENVEVIAListSelectedValue, cvoverrideFunctionEnum)
             If CHK_OverrideAtSteady.CheckState = CheckState.Checked Then
                 MyValveData.OverrideAtSteady = 1
             Else
@@ -499,7 +499,7 @@ Skip:
                 CVListIndex = Optimization_Mod.GetCVListIndex(LST_CVList.Text)
                 ' CVName is read from 1 to NumCVsInList.
                 For I = 1 To Optimization_Mod.CVLists(CVListIndex).NumCVsInList
-                    CMB_CustomList.AFTListAdd(Optimization_Mod.CVLists(CVListIndex).CVName(I), GetCustomCompIndex(Optimization_Mod.CVLists(CVListIndex).CVName(I)))
+                    CMB_CustomList.RENVEVIAListAdd(Optimization_Mod.CVLists(CVListIndex).CVName(I), GetCustomCompIndex(Optimization_Mod.CVLists(CVListIndex).CVName(I)))
                 Next I
 
                 If Not CommonStrings.EmptyString(CurrentText) And CurrentText <> "" Then
@@ -590,11 +590,11 @@ Skip:
 
         With CMB_AutofillGrid
             .BindStart()
-            .AFTListAdd("1", -1)
-            .AFTListAdd("2", -1)
-            .AFTListAdd("5", -1)
-            .AFTListAdd("10", -1)
-            .AFTListAdd("25", -1)
+            .RENVEVIAListAdd("1", -1)
+            .RENVEVIAListAdd("2", -1)
+            .RENVEVIAListAdd("5", -1)
+            .RENVEVIAListAdd("10", -1)
+            .RENVEVIAListAdd("25", -1)
             .BindEnd()
             ' The default autofill count is 10, one of the listed choices.
             .Text = "10"
@@ -702,16 +702,16 @@ Skip:
                     .BindStart()
                     ' Entry 0 is always No Override Function, and it is the default selection. A
                     ' PDCV gets no other entry.
-                    .AFTListAdd("No Override Function", cvoverrideFunctionEnum.cvoverrideFunctionNone)
+                    .RENVEVIAListAdd("No Override Function", cvoverrideFunctionEnum.cvoverrideFunctionNone)
                     If OPT_ValveType_PRV.Checked Then
-                        .AFTListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPres)
-                        .AFTListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
+                        .RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPres)
+                        .RENVEVIAListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
                     ElseIf OPT_ValveType_PSV.Checked Then
-                        .AFTListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPres)
-                        .AFTListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
+                        .RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPres)
+                        .RENVEVIAListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
                     ElseIf OPT_ValveType_FCV.Checked Then
-                        .AFTListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPres)
-                        .AFTListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPres)
+                        .RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPres)
+                        .RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPres)
                     ElseIf OPT_ValveType_PDCV.Checked Then
                         'no overrides
                     End If
@@ -767,14 +767,14 @@ Skip:
             ' Fields load only for a real selection. The last argument is 0 for the first event
             ' and 1 for the second.
             If .SelectedIndex >= 0 Then
-                Call Junction_Mod.LoadFieldsforEvent(CType(CMB_EventParameter_FirstEvent.AFTListSelectedValue, eventEnum), FRM_EventTab_FirstEvent, CType(Me, iCommonJunctionTransientform), 0)
+                Call Junction_Mod.LoadFieldsforEvent(CType(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue, eventEnum), FRM_EventTab_FirstEvent, CType(Me, iCommonJunctionTransientform), 0)
             End If
         End With
     End Sub
     Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
         With CMB_EventParameter_SecondEvent
             If .SelectedIndex >= 0 Then
-                Call Junction_Mod.LoadFieldsforEvent(CType(CMB_EventParameter_SecondEvent.AFTListSelectedValue, eventEnum), FRM_EventTab_SecondEvent, CType(Me, iCommonJunctionTransientform), 1)
+                Call Junction_Mod.LoadFieldsforEvent(CType(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue, eventEnum), FRM_EventTab_SecondEvent, CType(Me, iCommonJunctionTransientform), 1)
             End If
         End With
     End Sub

@@ -48,13 +48,13 @@ Partial Class ControlValve_Form
     Public WithEvents LBL_DownstreamPipe As Label
     Public WithEvents LBL_UpstreamPipe As Label
     Public WithEvents FRM_Pipes As GroupBox
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_Cancel As Button
     Public WithEvents BTN_Help As Button
     Public WithEvents TXT_JctNumber As TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents OPT_OverrideStagnation_Stagnation As RadioButton
     Public WithEvents OPT_OverrideStagnation_Static As RadioButton
     Public WithEvents FRM_OverrideStagnation As Panel
@@ -62,7 +62,7 @@ Partial Class ControlValve_Form
     Public WithEvents CMB_OverrideUnits As SelteVel
     Public WithEvents OPT_OverrideType_Head As RadioButton
     Public WithEvents OPT_OverrideType_Pressure As RadioButton
-    Public WithEvents CMB_OverrideFunction As AFTComboBox
+    Public WithEvents CMB_OverrideFunction As RENVEVIAComboBox
     Public WithEvents CHK_OverrideAtSteady As CheckBox
     Public WithEvents LBL_OverrideSetting As Label
     Public WithEvents FRM_Override As GroupBox

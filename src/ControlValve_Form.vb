@@ -22,18 +22,18 @@ Partial Friend Class ControlValve_Form
     Friend WithEvents FRM_Loss As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_ValveType As System.Windows.Forms.GroupBox
     Friend WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Friend WithEvents TAB_ControlValveModel As AFTTabPage
+    Friend WithEvents TAB_ControlValveModel As RENVEVIATabPage
     Friend WithEvents BTN_ShowFailureGraph_ClosingTransient As System.Windows.Forms.Button
     Friend WithEvents FRM_FailureTransientTab_ClosingTransient As System.Windows.Forms.Panel
-    Friend WithEvents TAB_FailureTransientData_ClosingTransient As AFTTabPage
+    Friend WithEvents TAB_FailureTransientData_ClosingTransient As RENVEVIATabPage
     Friend WithEvents BTN_ShowFailureGraph_OpeningTransient As System.Windows.Forms.Button
     Friend WithEvents FRM_FailureTransientTab_OpeningTransient As System.Windows.Forms.Panel
-    Friend WithEvents TAB_FailureTransientData_OpeningTransient As AFTTabPage
-    Friend WithEvents TAB_FailureTransientData As AFTTab
+    Friend WithEvents TAB_FailureTransientData_OpeningTransient As RENVEVIATabPage
+    Friend WithEvents TAB_FailureTransientData As RENVEVIATab
     Friend WithEvents OPT_AbsoluteTransientFailure_Relative As System.Windows.Forms.RadioButton
     Friend WithEvents FRM_FailureTransientData As System.Windows.Forms.GroupBox
     Friend WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Friend WithEvents TAB_FailureTransient As AFTTabPage
+    Friend WithEvents TAB_FailureTransient As RENVEVIATabPage
     Friend WithEvents CHK_RepeatControlTransient_FirstTransient As System.Windows.Forms.CheckBox
     Friend WithEvents BTN_ShowControlGraph_FirstTransient As System.Windows.Forms.Button
     ''' <summary>
@@ -58,14 +58,14 @@ Partial Friend Class ControlValve_Form
     Friend WithEvents CHK_ApplyClosingRate As System.Windows.Forms.CheckBox
     Friend WithEvents CHK_ApplyOpeningRate As System.Windows.Forms.CheckBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents TAB_DesignAlerts As AFTTabPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents BTN_DAInvert As System.Windows.Forms.Button
     Friend WithEvents BTN_DAAll As System.Windows.Forms.Button
     Friend WithEvents BTN_DANone As System.Windows.Forms.Button
     Friend WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Friend WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Friend WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Friend WithEvents mCvVsTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCvVsOpenPct As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BTN_AlwaysControlDefault As System.Windows.Forms.Button
@@ -125,11 +125,6 @@ Partial Friend Class ControlValve_Form
     Friend JumpToPipeIndex As Integer
     Friend CurrentJctIndex As Integer
 
-    ''' <summary>
-    ''' This is an auto-implemented property, so it starts False. Being Private, only code in this
-    ''' class can change it.
-    ''' </summary>
-    Private Property IsLoadingUnits() As Boolean
     ''' <summary>
     ''' Both strings are Nothing, not an empty string, until something assigns them.
     ''' </summary>

@@ -36,7 +36,7 @@
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(236, 135)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -49,7 +49,7 @@
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(161, 135)
 		Me.BTN_OK.Name = "BTN_OK"

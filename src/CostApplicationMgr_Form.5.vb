@@ -105,7 +105,7 @@ Partial Friend Class CostApplicationMgr_Form
 	Private Sub CMB_ExpandCollapse_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_ExpandCollapse.SelectedIndexChanged
 		' The outline level is the list index of the chosen entry. The selection is then moved to
 		' cell 0,0 because the outline changes which rows are visible.
-		GRD_CostApply.Outline(CMB_ExpandCollapse.AFTListGetIndex(CMB_ExpandCollapse.SelectedItem.Name))
+		GRD_CostApply.Outline(CMB_ExpandCollapse.RENVEVIAListGetIndex(CMB_ExpandCollapse.SelectedItem.Name))
 		GRD_CostApply.Select(0, 0)
 	End Sub
 

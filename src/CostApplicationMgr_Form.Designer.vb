@@ -18,7 +18,7 @@ Partial Class CostApplicationMgr_Form
 	Public WithEvents OPT_SortJcts_Number As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_SortJcts_Type As System.Windows.Forms.RadioButton
 	Public WithEvents FRM_SortJcts As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_ExpandCollapse As CodeBase.AFTComboBox
+	Public WithEvents CMB_ExpandCollapse As CodeBase.RENVEVIAComboBox
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
@@ -58,7 +58,7 @@ Partial Class CostApplicationMgr_Form
         Me.IMG_OptUnSelected = New System.Windows.Forms.PictureBox
         Me.IMG_OptSelected = New System.Windows.Forms.PictureBox
         Me.LBL_ExpandCollapse = New System.Windows.Forms.Label
-        Me.CMB_ExpandCollapse = New CodeBase.AFTComboBox
+        Me.CMB_ExpandCollapse = New CodeBase.RENVEVIAComboBox
         Me.GRD_CostApply = New CodeBase.DradaVan
         Me.FRM_DataChange.SuspendLayout()
         Me.FRM_ApplyTo.SuspendLayout()

@@ -28,7 +28,6 @@ Partial Friend Class CostApplicationMgr_Form
 #Region "Common Declarations"
     Private mvarFormObjType As ComponentData.objtypesEnum
     Private mvarFormObjIndex As Integer
-    Friend RENVEVIAComboBoxesInitialized As Boolean = False
     Private LocalBackupJctObj As JunctionCommon
     Private LocalBackupPipeObj As Pipe_Cls
 

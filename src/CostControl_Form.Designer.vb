@@ -48,7 +48,7 @@
     Public WithEvents OPT_Strategy_GradientBased As System.Windows.Forms.RadioButton
     Public WithEvents BTN_Advanced As System.Windows.Forms.Button
     Public WithEvents BTN_Default As System.Windows.Forms.Button
-    Public WithEvents CMB_OptimizationMethod As AFTComboBox
+    Public WithEvents CMB_OptimizationMethod As RENVEVIAComboBox
     Public WithEvents LBL_OptimizationMethod As System.Windows.Forms.Label
     Public WithEvents FRM_Parameters As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Optimize_DoNotOptimize As System.Windows.Forms.RadioButton
@@ -57,11 +57,11 @@
     Public WithEvents OPT_Optimize_Continuous As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Optimize As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DependentDesignCase As System.Windows.Forms.CheckBox
-    Public WithEvents LST_ObjectivesExclusive As AFTListBox
+    Public WithEvents LST_ObjectivesExclusive As RENVEVIAListBox
     Public WithEvents OPT_Objective_Maximize As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Objective_Minimize As System.Windows.Forms.RadioButton
-    Public WithEvents LST_Objectives As AFTCheckedListBox
-    Public WithEvents CMB_ObjectiveType As AFTComboBox
+    Public WithEvents LST_Objectives As RENVEVIACheckedListBox
+    Public WithEvents CMB_ObjectiveType As RENVEVIAComboBox
     Public WithEvents FRM_Objective As System.Windows.Forms.GroupBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
@@ -131,10 +131,10 @@
         Me.CMB_MaxInitialCostUnits = New SelteVel()
         Me.CMB_RatePerPeriod = New SelteVel()
         Me.CMB_SystemLifeUnits = New SelteVel()
-        Me.CMB_OptimizationMethod = New AFTComboBox()
-        Me.LST_ObjectivesExclusive = New AFTListBox()
-        Me.LST_Objectives = New AFTCheckedListBox()
-        Me.CMB_ObjectiveType = New AFTComboBox()
+        Me.CMB_OptimizationMethod = New RENVEVIAComboBox()
+        Me.LST_ObjectivesExclusive = New RENVEVIAListBox()
+        Me.LST_Objectives = New RENVEVIACheckedListBox()
+        Me.CMB_ObjectiveType = New RENVEVIAComboBox()
         Me.FRM_EnergyCost.SuspendLayout()
         Me.FRM_SystemLife.SuspendLayout()
         Me.FRM_Parameters.SuspendLayout()

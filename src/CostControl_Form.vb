@@ -55,7 +55,7 @@ Friend Class CostControl_Form
                 ' Life is shown only when its units exist. Otherwise the box is blanked, so a
                 ' stored life without units does not reach the screen.
                 TXT_Life.Text = ConvertToString(.SystemLife)
-                CMB_SystemLifeUnits.AFTListSetSelectedItem(.SystemLifeUnits, True)
+                CMB_SystemLifeUnits.RENVEVIAListSetSelectedItem(.SystemLifeUnits, True)
             Else
                 TXT_Life.Text = ""
             End If
@@ -555,7 +555,7 @@ Friend Class CostControl_Form
         Dim ThisCostTypeEnum As optobjCostTypeEnum
 
         'Get opt type
-        CategoryLevel = CMB_ObjectiveType.AFTListSelectedValue()
+        CategoryLevel = CMB_ObjectiveType.RENVEVIAListSelectedValue()
 
         'Screen for special cases
         If FormUsage = optctrlFormUsageEnergyOnly And CategoryLevel <> optobjCategoryEnum.optobjCatMonetary Then
@@ -579,19 +579,19 @@ Friend Class CostControl_Form
                             ' The values stored in the list are the enum values themselves. The
                             ' Load and Transfer routines match checked items by Value, not by
                             ' position.
-                            .AFTListAdd(GetObjectiveCostTypeName(ThisCostTypeEnum, False), ThisCostTypeEnum)
+                            .RENVEVIAListAdd(GetObjectiveCostTypeName(ThisCostTypeEnum, False), ThisCostTypeEnum)
                         Next
                     End If
 
                     'Add operational costs
-                    .AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation, False), optobjCostTypeEnum.optobjCostTypeOperation)
+                    .RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation, False), optobjCostTypeEnum.optobjCostTypeOperation)
                     .BindEnd()
 
                     'Check something if this is a pure energy situation
                     If FormUsage = optctrlFormUsageEnergyOnly Then
                         ' In energy-only use, operation costs are the only entry, and they are
                         ' checked so that a cost type is always selected.
-                        .SetItemChecked(.AFTListGetIndex(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation, False)), True)
+                        .SetItemChecked(.RENVEVIAListGetIndex(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation, False)), True)
                     End If
                     .Visible = True
                 End With
@@ -614,7 +614,7 @@ Friend Class CostControl_Form
                 With LST_ObjectivesExclusive
                     .BindStart()
                     For ThisCostTypeEnum = optobjCostTypeEnum.optobjCostTypeFlowVolume To 13
-                        .AFTListAdd(GetObjectiveCostTypeName(ThisCostTypeEnum, False), ThisCostTypeEnum)
+                        .RENVEVIAListAdd(GetObjectiveCostTypeName(ThisCostTypeEnum, False), ThisCostTypeEnum)
                     Next
                     .Visible = True
                     .BindEnd()
@@ -841,7 +841,7 @@ Friend Class CostControl_Form
             End Select
 
             'Solution Tower
-            CMB_OptimizationMethod.SelectedIndex = CMB_OptimizationMethod.AFTListGetIndex(.Method)
+            CMB_OptimizationMethod.SelectedIndex = CMB_OptimizationMethod.RENVEVIAListGetIndex(.Method)
 
             'Load up the optimization direction
             Select Case .MinMaxFlag
@@ -857,7 +857,7 @@ Friend Class CostControl_Form
             LoadOptimizationObjectives(False)
             ' LoadOptimizationObjectives rebuilds the category list first. Setting SelectedIndex
             ' then builds the cost-type lists that the loops below check.
-            CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.AFTListGetIndex(.ObjectiveCategory)
+            CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.RENVEVIAListGetIndex(.ObjectiveCategory)
             ' An unknown category falls back to the first entry, which is monetary.
             If CMB_ObjectiveType.SelectedIndex = -1 Then CMB_ObjectiveType.SelectedIndex = 0
 
@@ -865,17 +865,17 @@ Friend Class CostControl_Form
             If .ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary Then
                 ' Each list item is compared with every stored type. Stored types not in the list
                 ' are dropped silently, and duplicate entries just check the same item again.
-                For i = 0 To (LST_Objectives.AFTList.Count - 1)
+                For i = 0 To (LST_Objectives.RENVEVIAList.Count - 1)
                     For j = 1 To .NumObjectiveCostTypes
-                        If LST_Objectives.AFTList(i).Value = .ObjectiveCostType(j) Then
+                        If LST_Objectives.RENVEVIAList(i).Value = .ObjectiveCostType(j) Then
                             LST_Objectives.SetItemChecked(i, True)
                         End If
                     Next j
                 Next i
             Else
-                For i = 0 To (LST_ObjectivesExclusive.AFTList.Count - 1)
+                For i = 0 To (LST_ObjectivesExclusive.RENVEVIAList.Count - 1)
                     For j = 1 To .NumObjectiveCostTypes
-                        If LST_ObjectivesExclusive.AFTList(i).Value = .ObjectiveCostType(j) Then
+                        If LST_ObjectivesExclusive.RENVEVIAList(i).Value = .ObjectiveCostType(j) Then
                             LST_ObjectivesExclusive.SetSelected(i, True)
                         End If
                     Next j
@@ -924,22 +924,22 @@ Friend Class CostControl_Form
 
             'Load up the cost info
             LoadOptimizationObjectives(EnergyOnly)
-            CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.AFTListGetIndex(.CostDataType)
+            CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.RENVEVIAListGetIndex(.CostDataType)
             If CMB_ObjectiveType.SelectedIndex = -1 Then CMB_ObjectiveType.SelectedIndex = 0
 
             'Check appropriate options
             If .CostDataType = optobjCategoryEnum.optobjCatMonetary Then
-                For i = 0 To (LST_Objectives.AFTList.Count - 1)
+                For i = 0 To (LST_Objectives.RENVEVIAList.Count - 1)
                     For j = 1 To .NumCostTypes
-                        If LST_Objectives.AFTList(i).Value = .CostType(j) Then
+                        If LST_Objectives.RENVEVIAList(i).Value = .CostType(j) Then
                             LST_Objectives.SetItemChecked(i, True)
                         End If
                     Next j
                 Next i
             Else
-                For i = 0 To (LST_ObjectivesExclusive.AFTList.Count - 1)
+                For i = 0 To (LST_ObjectivesExclusive.RENVEVIAList.Count - 1)
                     For j = 1 To .NumCostTypes
-                        If LST_ObjectivesExclusive.AFTList(i).Value = .CostType(j) Then
+                        If LST_ObjectivesExclusive.RENVEVIAList(i).Value = .CostType(j) Then
                             LST_ObjectivesExclusive.SetSelected(i, True)
                         End If
                     Next j
@@ -982,7 +982,7 @@ Friend Class CostControl_Form
 
             'Load up solution tower method
             If CMB_OptimizationMethod.SelectedIndex >= 0 Then
-                OptimizationData.Method = CMB_OptimizationMethod.AFTListSelectedValue()
+                OptimizationData.Method = CMB_OptimizationMethod.RENVEVIAListSelectedValue()
             End If
 
             'Load up the optimization direction
@@ -993,22 +993,22 @@ Friend Class CostControl_Form
             End If
 
             'Load up the cost info
-            .ObjectiveCategory = CMB_ObjectiveType.AFTListSelectedValue()
+            .ObjectiveCategory = CMB_ObjectiveType.RENVEVIAListSelectedValue()
             ' The count restarts at 0 and fills a 1-based array. When nothing is checked or
             ' selected, the count stays 0.
             .NumObjectiveCostTypes = 0
             If .ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary Then
-                For i = 0 To (LST_Objectives.AFTList.Count - 1)
+                For i = 0 To (LST_Objectives.RENVEVIAList.Count - 1)
                     If LST_Objectives.GetItemChecked(i) = True Then
                         .NumObjectiveCostTypes = .NumObjectiveCostTypes + 1
-                        .ObjectiveCostType(.NumObjectiveCostTypes) = LST_Objectives.AFTList(i).Value
+                        .ObjectiveCostType(.NumObjectiveCostTypes) = LST_Objectives.RENVEVIAList(i).Value
                     End If
                 Next i
             Else
-                For i = 0 To (LST_ObjectivesExclusive.AFTList.Count - 1)
+                For i = 0 To (LST_ObjectivesExclusive.RENVEVIAList.Count - 1)
                     If LST_ObjectivesExclusive.GetSelected(i) = True Then
                         .NumObjectiveCostTypes = .NumObjectiveCostTypes + 1
-                        .ObjectiveCostType(.NumObjectiveCostTypes) = LST_ObjectivesExclusive.AFTList(i).Value
+                        .ObjectiveCostType(.NumObjectiveCostTypes) = LST_ObjectivesExclusive.RENVEVIAList(i).Value
                     End If
                 Next i
             End If
@@ -1084,22 +1084,22 @@ Friend Class CostControl_Form
             End If
 
             'Load the cost info
-            .CostDataType = CMB_ObjectiveType.AFTListSelectedValue()
+            .CostDataType = CMB_ObjectiveType.RENVEVIAListSelectedValue()
             ' Same 1-based fill as in Transfer_OptimizationData. An empty selection leaves
             ' NumCostTypes at 0.
             .NumCostTypes = 0
             If .CostDataType = optobjCategoryEnum.optobjCatMonetary Then
-                For i = 0 To (LST_Objectives.AFTList.Count - 1)
+                For i = 0 To (LST_Objectives.RENVEVIAList.Count - 1)
                     If LST_Objectives.GetItemChecked(i) = True Then
                         .NumCostTypes = .NumCostTypes + 1
-                        .CostType(.NumCostTypes) = LST_Objectives.AFTList(i).Value
+                        .CostType(.NumCostTypes) = LST_Objectives.RENVEVIAList(i).Value
                     End If
                 Next i
             Else
-                For i = 0 To (LST_ObjectivesExclusive.AFTList.Count - 1)
+                For i = 0 To (LST_ObjectivesExclusive.RENVEVIAList.Count - 1)
                     If LST_ObjectivesExclusive.GetSelected(i) = True Then
                         .NumCostTypes = .NumCostTypes + 1
-                        .CostType(.NumCostTypes) = LST_ObjectivesExclusive.AFTList(i).Value
+                        .CostType(.NumCostTypes) = LST_ObjectivesExclusive.RENVEVIAList(i).Value
                     End If
                 Next i
             End If
@@ -1182,7 +1182,7 @@ Friend Class CostControl_Form
             For tempCategoryEnum = optobjCategoryEnum.optobjCatMonetary To ObjCostTypeRange
                 supportcategorystring = GetObjectiveCategoryName(tempCategoryEnum)
                 If Not String.IsNullOrEmpty(supportcategorystring) Then
-                    .AFTListAdd(supportcategorystring, tempCategoryEnum)
+                    .RENVEVIAListAdd(supportcategorystring, tempCategoryEnum)
                 End If
             Next tempCategoryEnum
             .BindEnd()
@@ -1201,8 +1201,8 @@ Friend Class CostControl_Form
         With LST_Objectives
             ' The hidden list in category 11 is ignored even if it still holds checked items.
             If .Visible Then
-                For i = 0 To (.AFTList.Count - 1)
-                    Select Case LST_Objectives.AFTList(i).Value
+                For i = 0 To (.RENVEVIAList.Count - 1)
+                    Select Case LST_Objectives.RENVEVIAList(i).Value
                         Case 3, optobjCostTypeEnum.optobjCostTypeOperation
                             'This is part of an LCC; if checked, turn
                             'life cycle stuff on
@@ -1226,8 +1226,8 @@ Friend Class CostControl_Form
 
         With LST_Objectives
             If .Visible Then
-                For i = 0 To (.AFTList.Count - 1)
-                    Select Case LST_Objectives.AFTList(i).Value
+                For i = 0 To (.RENVEVIAList.Count - 1)
+                    Select Case LST_Objectives.RENVEVIAList(i).Value
                         Case optobjCostTypeEnum.optobjCostTypeOperation
                             'This is part of an LCC; if checked and using
                             'predefined costs, turn DESSIZ cost settings
@@ -1268,7 +1268,7 @@ Friend Class CostControl_Form
         With CMB_OptimizationMethod
             'Get current level
             If .SelectedIndex >= 0 Then
-                methodlevel = CMB_OptimizationMethod.AFTListSelectedValue()
+                methodlevel = CMB_OptimizationMethod.RENVEVIAListSelectedValue()
             Else
                 ' -1 means nothing was selected, and nothing is reselected afterwards.
                 methodlevel = -1
@@ -1282,13 +1282,13 @@ Friend Class CostControl_Form
                 ' Gradient methods 1 to 4 are offered only for continuous or discrete sizing, with
                 ' 1 as the default. For Do Not Size or Calculate Costs the list stays empty.
                 If OPT_Optimize_Continuous.Checked = True Or OPT_Optimize_Discrete.Checked = True Then
-                    .AFTListAdd(GetOptimizationMethodText(1, False), 1)
-                    .AFTListAdd(GetOptimizationMethodText(3, False), 3)
-                    .AFTListAdd(GetOptimizationMethodText(2, False), 2)
-                    .AFTListAdd(GetOptimizationMethodText(4, False), 4)
+                    .RENVEVIAListAdd(GetOptimizationMethodText(1, False), 1)
+                    .RENVEVIAListAdd(GetOptimizationMethodText(3, False), 3)
+                    .RENVEVIAListAdd(GetOptimizationMethodText(2, False), 2)
+                    .RENVEVIAListAdd(GetOptimizationMethodText(4, False), 4)
                 End If
                 .BindEnd()
-                .AFTListSetSelectedItem(GetOptimizationMethodText(1, False), True)
+                .RENVEVIAListSetSelectedItem(GetOptimizationMethodText(1, False), True)
             Else
                 If OPT_Strategy_GeneticAlgorithm.Checked = True Then
                     ' GA with continuous sizing gives an empty list. The continuous handler forces
@@ -1296,13 +1296,13 @@ Friend Class CostControl_Form
                     If OPT_Optimize_Continuous.Checked = True Then
                     ElseIf OPT_Optimize_Discrete.Checked = True Then
                         'GA Discrete methods
-                        .AFTListAdd(GetOptimizationMethodText(5, False), 5)
-                        .AFTListAdd(GetOptimizationMethodText(6, False), 6)
-                        .AFTListAdd(GetOptimizationMethodText(7, False), 7)
-                        .AFTListAdd(GetOptimizationMethodText(8, False), 8)
-                        .AFTListAdd(GetOptimizationMethodText(9, False), 9)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(5, False), 5)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(6, False), 6)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(7, False), 7)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(8, False), 8)
+                        .RENVEVIAListAdd(GetOptimizationMethodText(9, False), 9)
                         .BindEnd()
-                        .AFTListSetSelectedItem(GetOptimizationMethodText(6, False), True)
+                        .RENVEVIAListSetSelectedItem(GetOptimizationMethodText(6, False), True)
                     End If
                 End If
             End If
@@ -1314,9 +1314,9 @@ Friend Class CostControl_Form
                 ' The old method is kept only if it is in the new list. For example, GA method 7
                 ' is not among gradient methods 1 to 4, so the default 1 stays selected.
                 If (OPT_Optimize_Continuous.Checked = True) Or (OPT_Optimize_Discrete.Checked = True) Then
-                    callback = CMB_OptimizationMethod.AFTListGetIndex(methodlevel)
+                    callback = CMB_OptimizationMethod.RENVEVIAListGetIndex(methodlevel)
                     If callback >= 0 Then
-                        .AFTListSetSelectedItem(CMB_OptimizationMethod.AFTList(CMB_OptimizationMethod.AFTListGetIndex(methodlevel)).Name, True)
+                        .RENVEVIAListSetSelectedItem(CMB_OptimizationMethod.RENVEVIAList(CMB_OptimizationMethod.RENVEVIAListGetIndex(methodlevel)).Name, True)
                     End If
                 End If
             End If
@@ -1424,7 +1424,7 @@ Friend Class CostControl_Form
         OldEnergyLVL = TXT_EnergyCost.Text.Trim
 
         If CMB_ObjectiveType.SelectedIndex >= 0 Then
-            ObjCostTypeCategory = CMB_ObjectiveType.AFTListSelectedValue()
+            ObjCostTypeCategory = CMB_ObjectiveType.RENVEVIAListSelectedValue()
         Else
             ' With no category selected, monetary is assumed.
             ObjCostTypeCategory = optobjCategoryEnum.optobjCatMonetary
@@ -1546,7 +1546,7 @@ Friend Class CostControl_Form
         OldEnergyLVL = TXT_EnergyCost.Text.Trim
 
         If CMB_ObjectiveType.SelectedIndex >= 0 Then
-            ObjCostTypeCategory = CMB_ObjectiveType.AFTListSelectedValue()
+            ObjCostTypeCategory = CMB_ObjectiveType.RENVEVIAListSelectedValue()
         Else
             ObjCostTypeCategory = optobjCategoryEnum.optobjCatMonetary
         End If
@@ -1667,7 +1667,7 @@ Friend Class CostControl_Form
         OldEnergyLVL = TXT_EnergyCost.Text.Trim
 
         If CMB_ObjectiveType.SelectedIndex >= 0 Then
-            ObjCostTypeCategory = CMB_ObjectiveType.AFTListSelectedValue()
+            ObjCostTypeCategory = CMB_ObjectiveType.RENVEVIAListSelectedValue()
         Else
             ObjCostTypeCategory = optobjCategoryEnum.optobjCatMonetary
         End If
@@ -1785,7 +1785,7 @@ Friend Class CostControl_Form
         OldEnergyLVL = TXT_EnergyCost.Text.Trim
 
         If CMB_ObjectiveType.SelectedIndex >= 0 Then
-            ObjCostTypeCategory = CMB_ObjectiveType.AFTListSelectedValue()
+            ObjCostTypeCategory = CMB_ObjectiveType.RENVEVIAListSelectedValue()
         Else
             ObjCostTypeCategory = optobjCategoryEnum.optobjCatMonetary
         End If

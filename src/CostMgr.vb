@@ -2101,7 +2101,7 @@ EndForLoops:
     ''' Rebuilds the list with "(None)" first, then the tables of this type whose format matches.
     ''' The previous selection is restored by its text; otherwise "(None)" stays selected.
     ''' </summary>
-    Friend Sub FillScaleTables(ByRef Combo1 As AFTComboBox, ByRef TableType As scaletableEnum, ByRef TableFormat As tableUsageEnum)
+    Friend Sub FillScaleTables(ByRef Combo1 As RENVEVIAComboBox, ByRef TableType As scaletableEnum, ByRef TableFormat As tableUsageEnum)
         'Fills the scale tables for the designated Table type and format
         Dim idx As Integer
         Dim OldListIndex As String
@@ -2117,11 +2117,11 @@ EndForLoops:
 
             .BindStart()
             .BindEnd()
-            .AFTListAdd("(None)", -1)
+            .RENVEVIAListAdd("(None)", -1)
             For idx = 1 To mvarNumberOfScaleTables
                 If mvarScaleTableType(idx) = TableType Then
                     If mvarScaleTableFormat(idx) = TableFormat Or mvarScaleTableFormat(idx) = tableUsageEnum.tableUsageNone Then
-                        .AFTListAdd(mvarScaleTableName(idx), -1)
+                        .RENVEVIAListAdd(mvarScaleTableName(idx), -1)
                     End If
                 End If
             Next idx

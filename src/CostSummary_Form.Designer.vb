@@ -22,11 +22,11 @@ Imports DevExpress.XtraTab
     Public WithEvents TVW_Constraints As System.Windows.Forms.TreeView
     Public WithEvents LBL_Constraints As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_ConstraintSets As AFTTabPage
+    Public WithEvents SSTab_ConstraintSets As RENVEVIATabPage
     Public WithEvents TVW_RangeSets As System.Windows.Forms.TreeView
     Public WithEvents LBL_RangeSets As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_RangeSets As AFTTabPage
+    Public WithEvents SSTab_RangeSets As RENVEVIATabPage
     Public WithEvents TVW_Links As System.Windows.Forms.TreeView
     Public WithEvents LBL_LinkHeader As System.Windows.Forms.Label
     Public WithEvents LBL_NumberOfDesignVariables As System.Windows.Forms.Label
@@ -36,13 +36,13 @@ Imports DevExpress.XtraTab
     Public WithEvents LBL_NumberUnoptimizedPipes As System.Windows.Forms.Label
     Public WithEvents LBL_DVHeader As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_Linking As AFTTabPage
+    Public WithEvents SSTab_Linking As RENVEVIATabPage
     Public WithEvents TVW_CostDBs As System.Windows.Forms.TreeView
     Public WithEvents LBL_CostDB As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_CostDatabases As AFTTabPage
-    Public WithEvents SSTab As AFTTab
-    Friend WithEvents LST_Summary As AFTListBox
+    Public WithEvents SSTab_CostDatabases As RENVEVIATabPage
+    Public WithEvents SSTab As RENVEVIATab
+    Friend WithEvents LST_Summary As RENVEVIAListBox
 #End Region
 
     <System.Diagnostics.DebuggerNonUserCode()> Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
@@ -64,16 +64,16 @@ Imports DevExpress.XtraTab
         Me.BTN_Copy = New System.Windows.Forms.Button()
         Me.BTN_Close = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
-        Me.SSTab = New AFTTab()
-        Me.SSTab_ConstraintSets = New AFTTabPage()
+        Me.SSTab = New RENVEVIATab()
+        Me.SSTab_ConstraintSets = New RENVEVIATabPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.TVW_Constraints = New System.Windows.Forms.TreeView()
         Me.LBL_Constraints = New System.Windows.Forms.Label()
-        Me.SSTab_RangeSets = New AFTTabPage()
+        Me.SSTab_RangeSets = New RENVEVIATabPage()
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
         Me.TVW_RangeSets = New System.Windows.Forms.TreeView()
         Me.LBL_RangeSets = New System.Windows.Forms.Label()
-        Me.SSTab_Linking = New AFTTabPage()
+        Me.SSTab_Linking = New RENVEVIATabPage()
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel()
         Me.TVW_Links = New System.Windows.Forms.TreeView()
         Me.LBL_LinkHeader = New System.Windows.Forms.Label()
@@ -83,11 +83,11 @@ Imports DevExpress.XtraTab
         Me.LBL_NumberUnoptimizedPipesHdr = New System.Windows.Forms.Label()
         Me.LBL_NumberUnoptimizedPipes = New System.Windows.Forms.Label()
         Me.LBL_DVHeader = New System.Windows.Forms.Label()
-        Me.SSTab_CostDatabases = New AFTTabPage()
+        Me.SSTab_CostDatabases = New RENVEVIATabPage()
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
         Me.TVW_CostDBs = New System.Windows.Forms.TreeView()
         Me.LBL_CostDB = New System.Windows.Forms.Label()
-        Me.LST_Summary = New AFTListBox()
+        Me.LST_Summary = New RENVEVIAListBox()
         CType(Me.SSTab, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SSTab.SuspendLayout()
         Me.SSTab_ConstraintSets.SuspendLayout()

@@ -643,14 +643,14 @@ Friend Class CostSummary_Form
             End Select
 
             With LST_Summary
-                If .AFTList.Count = 0 Then
+                If .RENVEVIAList.Count = 0 Then
                     Cursor.Current = System.Windows.Forms.Cursors.Default
                     Return
                 End If
 
-                Data = LST_Summary.AFTList(0).Name
-                For i = 1 To .AFTList.Count - 1
-                    Data = Data & vbNewLine & LST_Summary.AFTList(i).Name
+                Data = LST_Summary.RENVEVIAList(0).Name
+                For i = 1 To .RENVEVIAList.Count - 1
+                    Data = Data & vbNewLine & LST_Summary.RENVEVIAList(i).Name
                 Next i
             End With
 
@@ -695,8 +695,8 @@ Friend Class CostSummary_Form
 
                 FileOpen(Num, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
                 With LST_Summary
-                    For i = 0 To .AFTList.Count - 1
-                        PrintLine(Num, LST_Summary.AFTList(i).Name)
+                    For i = 0 To .RENVEVIAList.Count - 1
+                        PrintLine(Num, LST_Summary.RENVEVIAList(i).Name)
                     Next i
                 End With
 

@@ -44,8 +44,8 @@ Partial Class CreateCandidateSet_Form
         BTN_Select_None = New System.Windows.Forms.Button()
         BTN_Select_All = New System.Windows.Forms.Button()
         BTN_Select_Delete = New System.Windows.Forms.Button()
-        CMB_PipeMaterials = New AFTComboBox()
-        LST_PipeDataSet = New AFTListBox()
+        CMB_PipeMaterials = New RENVEVIAComboBox()
+        LST_PipeDataSet = New RENVEVIAListBox()
         FRM_Sort.SuspendLayout()
         SuspendLayout()
         ' 
@@ -371,7 +371,7 @@ Partial Class CreateCandidateSet_Form
     Friend WithEvents TVW_MaterialSizes As TreeView
     Friend WithEvents BTN_Add As Button
     Friend WithEvents BTN_AddDuct As Button
-    Friend WithEvents LST_PipeDataSet As AFTListBox
+    Friend WithEvents LST_PipeDataSet As RENVEVIAListBox
     Friend WithEvents BTN_Help As Button
     Friend WithEvents BTN_Cancel As Button
     Friend WithEvents BTN_OK As Button
@@ -385,5 +385,5 @@ Partial Class CreateCandidateSet_Form
     Public WithEvents BTN_Select_None As Button
     Public WithEvents BTN_Select_All As Button
     Public WithEvents BTN_Select_Delete As Button
-    Friend WithEvents CMB_PipeMaterials As AFTComboBox
+    Friend WithEvents CMB_PipeMaterials As RENVEVIAComboBox
 End Class

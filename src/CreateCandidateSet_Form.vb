@@ -147,18 +147,18 @@ Partial Friend Class CreateCandidateSet_Form
 		Dim i As Integer
 		Dim j As Integer
 		
-		If LST_PipeDataSet.AFTList.Count = 0 Then Exit Sub
+		If LST_PipeDataSet.RENVEVIAList.Count = 0 Then Exit Sub
 		
 		ArrayUnderlimit = 1
-		ArrayUpperlimit = LST_PipeDataSet.AFTList.Count
+		ArrayUpperlimit = LST_PipeDataSet.RENVEVIAList.Count
 		
 		'Load pipe Sizes and Diameters into arrays
 		Dim SizeString(ArrayUpperlimit) As String
 		Dim Diameter(ArrayUpperlimit) As Integer
 		' Arrays are sized Count + 1 with element 0 unused. Array entry i holds list item i - 1.
 		For i = ArrayUnderlimit To ArrayUpperlimit
-			SizeString(i) = LST_PipeDataSet.AFTList(i - 1).Name
-			Diameter(i) = LST_PipeDataSet.AFTList(i - 1).Value
+			SizeString(i) = LST_PipeDataSet.RENVEVIAList(i - 1).Name
+			Diameter(i) = LST_PipeDataSet.RENVEVIAList(i - 1).Value
 		Next i
 		
 		Sort_Long_Array_With_StringData(Diameter, SizeString, ArrayUpperlimit)
@@ -173,7 +173,7 @@ Partial Friend Class CreateCandidateSet_Form
 		LST_PipeDataSet.BindStart()
 		'Refill LST_RangeDataSet list with new data
 		For i = ArrayUnderlimit To ArrayUpperlimit
-			If Not String.IsNullOrEmpty(SizeString(i)) = True Then LST_PipeDataSet.AFTListAdd(SizeString(i), Diameter(i))
+			If Not String.IsNullOrEmpty(SizeString(i)) = True Then LST_PipeDataSet.RENVEVIAListAdd(SizeString(i), Diameter(i))
 		Next i
 		LST_PipeDataSet.BindEnd()
 	End Sub
@@ -250,7 +250,7 @@ Partial Friend Class CreateCandidateSet_Form
                             End If
 						End If
 						PipeDiameter = GetMaterialID_Feet(MaterialName, DisplaySize, DisplayType)
-						LST_PipeDataSet.AFTListAdd(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision))
+						LST_PipeDataSet.RENVEVIAListAdd(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision))
 						NodeIndex = NodeIndex + 1
 					Loop
 				End If
@@ -259,10 +259,10 @@ Partial Friend Class CreateCandidateSet_Form
 				' message instead of being added.
 				If SortType = 0 Then
 					PipeDiameter = GetMaterialID_Feet(MaterialName, TVW_MaterialSizes.SelectedNode.Parent.Text, TVW_MaterialSizes.SelectedNode.Text)
-					If LST_PipeDataSet.AFTListcontains(TVW_MaterialSizes.SelectedNode.Parent.Text & ", " & TVW_MaterialSizes.SelectedNode.Text, CInt(PipeDiameter * ImpliedPrecision)) Then
+					If LST_PipeDataSet.RENVEVIAListcontains(TVW_MaterialSizes.SelectedNode.Parent.Text & ", " & TVW_MaterialSizes.SelectedNode.Text, CInt(PipeDiameter * ImpliedPrecision)) Then
 						str_Renamed = str_Renamed & TVW_MaterialSizes.SelectedNode.Parent.Text & ", " & TVW_MaterialSizes.SelectedNode.Text & Chr(13) & Chr(10)
 					Else
-						LST_PipeDataSet.AFTListAdd(TVW_MaterialSizes.SelectedNode.Parent.Text & ", " & TVW_MaterialSizes.SelectedNode.Text, CInt(PipeDiameter * ImpliedPrecision))
+						LST_PipeDataSet.RENVEVIAListAdd(TVW_MaterialSizes.SelectedNode.Parent.Text & ", " & TVW_MaterialSizes.SelectedNode.Text, CInt(PipeDiameter * ImpliedPrecision))
 					End If
 				Else
 					' Type-view roots come from GetAllMaterialTypes, and their children were
@@ -283,17 +283,17 @@ Partial Friend Class CreateCandidateSet_Form
 
                     If tmp_MaterialIndex > 0 And tmp_SizeIndex > 0 And tmp_TypeIndex > 0 Then
                         tmp_PipeInfo = PipeMaterialList(tmp_MaterialIndex).PipeSize(tmp_SizeIndex)
-                        If LST_PipeDataSet.AFTListcontains(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision)) Then
+                        If LST_PipeDataSet.RENVEVIAListcontains(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision)) Then
                             str_Renamed = str_Renamed & DisplaySize & ", " & DisplayType & Chr(13) & Chr(10)
                         Else
-                            LST_PipeDataSet.AFTListAdd(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision))
+                            LST_PipeDataSet.RENVEVIAListAdd(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision))
                         End If
                         tmp_PipeInfo = Nothing
                     Else
-                        If LST_PipeDataSet.AFTListcontains(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision)) Then
+                        If LST_PipeDataSet.RENVEVIAListcontains(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision)) Then
                             str_Renamed = str_Renamed & DisplaySize & ", " & DisplayType & Chr(13) & Chr(10)
                         Else
-                            LST_PipeDataSet.AFTListAdd(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision))
+                            LST_PipeDataSet.RENVEVIAListAdd(DisplaySize & ", " & DisplayType, CInt(PipeDiameter * ImpliedPrecision))
                         End If
                     End If
                 End If
@@ -347,7 +347,7 @@ Partial Friend Class CreateCandidateSet_Form
 			With .CMB_Schedule
 				.BindStart()
 				For i = 1 To NumTypes
-					.AFTListAdd(TempArray(i), 0)
+					.RENVEVIAListAdd(TempArray(i), 0)
 				Next i
 				.BindEnd()
 				
@@ -356,7 +356,7 @@ Partial Friend Class CreateCandidateSet_Form
 				If OPT_Sort_TypeScheduleClass.Checked = True Then
 					TempType = GetSelectedType
 					If Not String.IsNullOrEmpty(TempType) Then
-						.SelectedIndex = .AFTListGetIndex(TempType)
+						.SelectedIndex = .RENVEVIAListGetIndex(TempType)
 					Else
 						.SelectedIndex = 0
 					End If
@@ -379,7 +379,7 @@ Partial Friend Class CreateCandidateSet_Form
 			With duct_size_form_instance
 				' Dialog values are converted to feet to compare with GetMaterialDuctWidth_Feet
 				' and GetMaterialDuctHeight_Feet.
-				conversion_factor_from_feet = Convert_To_Feet(.CMB_Units.AFTListSelectedNameText)
+				conversion_factor_from_feet = Convert_To_Feet(.CMB_Units.RENVEVIAListSelectedNameText)
 				MaxHeight = conversion_factor_from_feet * CSingle(.TXT_MaxHeight.Text, False, False)
 				MinHeight = conversion_factor_from_feet * CSingle(.TXT_MinHeight.Text, False, False)
 				IncrHeight = conversion_factor_from_feet * CSingle(.TXT_IncrHeight.Text, False, False)
@@ -414,7 +414,7 @@ Partial Friend Class CreateCandidateSet_Form
 
                     If IsValidDuct(TempSize, TempType, MaxWidth, MinWidth, IncrWidth, MaxHeight, MinHeight, IncrHeight, SelectedSchedule) Then
 						PipeDiameter = GetMaterialID_Feet(MaterialName, TempSize, TempType)
-						Me.LST_PipeDataSet.AFTListAdd(TempSize & ", " & TempType, CInt(PipeDiameter * ImpliedPrecision))
+						Me.LST_PipeDataSet.RENVEVIAListAdd(TempSize & ", " & TempType, CInt(PipeDiameter * ImpliedPrecision))
 						Me.LST_PipeDataSet.BindEnd()
 					End If
 				Next node
@@ -432,7 +432,7 @@ Partial Friend Class CreateCandidateSet_Form
 	Private Sub BTN_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_OK.Click
 		Dim tmpMsg As String
 		' The dialog stays open until the list holds at least one size.
-		If LST_PipeDataSet.AFTList.Count < 1 Then
+		If LST_PipeDataSet.RENVEVIAList.Count < 1 Then
 			tmpMsg = "Add at least one pipe size, or select Cancel."
 			ShowMessage(tmpMsg, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me)
 			Exit Sub
@@ -446,12 +446,12 @@ Partial Friend Class CreateCandidateSet_Form
 	'------------------------------------------------------------------------------------------------------------------------------------------
 	Private Function RangeSetChanged(ByVal rsIndex As Long) As Boolean
 		With LST_PipeDataSet
-			If .AFTList.Count = 0 Or .SelectedIndex = - 1 Then Exit Function
+			If .RENVEVIAList.Count = 0 Or .SelectedIndex = - 1 Then Exit Function
 		End With
 		
 		' A different count counts as a change. Otherwise entries are compared by position, so the
 		' same sizes in another order also count as changed.
-		If PipeSizeRange(rsIndex).NumDiscreteSizes <> LST_PipeDataSet.AFTList.Count Then
+		If PipeSizeRange(rsIndex).NumDiscreteSizes <> LST_PipeDataSet.RENVEVIAList.Count Then
 			RangeSetChanged = True
 			Exit Function
 		End If
@@ -461,16 +461,16 @@ Partial Friend Class CreateCandidateSet_Form
         Dim j As Integer
 
         With LST_PipeDataSet
-            NumSizes = .AFTList.Count
+            NumSizes = .RENVEVIAList.Count
 
             For i = 1 To NumSizes
-                j = .AFTList(i - 1).Name.IndexOf(",")
+                j = .RENVEVIAList(i - 1).Name.IndexOf(",")
                 ' Stored entries are 1-based and list items 0-based, hence i - 1.
-                If PipeSizeRange(rsIndex).DiscreteSizeList(i).MSize <> .AFTList(i - 1).Name.Substring(0, j) Then
+                If PipeSizeRange(rsIndex).DiscreteSizeList(i).MSize <> .RENVEVIAList(i - 1).Name.Substring(0, j) Then
                     RangeSetChanged = True
                     Exit Function
                 End If
-                If PipeSizeRange(rsIndex).DiscreteSizeList(i).MType <> .AFTList(i - 1).Name.Substring(j + 1).Trim Then
+                If PipeSizeRange(rsIndex).DiscreteSizeList(i).MType <> .RENVEVIAList(i - 1).Name.Substring(j + 1).Trim Then
                     RangeSetChanged = True
                     Exit Function
                 End If
@@ -498,7 +498,7 @@ Partial Friend Class CreateCandidateSet_Form
 		cur_pipe_shape = PipeMaterialList(GetMatNameIndex(PipeStandard)).Geometry
 		If Not cur_pipe_shape = 4 Then Exit Sub
 		
-		If LST_PipeDataSet.AFTList.Count = 0 Then Exit Sub
+		If LST_PipeDataSet.RENVEVIAList.Count = 0 Then Exit Sub
 
 		Dim PreviousMouseCursor As System.Windows.Forms.Cursor
 		PreviousMouseCursor = System.Windows.Forms.Cursor.Current
@@ -518,16 +518,16 @@ Partial Friend Class CreateCandidateSet_Form
 			'To start, make a complete pass through all pairs of pipe types
 			Do While FoundMatch = True
 				FoundMatch = False
-				For i = 1 To .AFTList.Count
-					FindComma = .AFTList(i - 1).Name.IndexOf(",")
-					SizeName = .AFTList(i - 1).Name.Substring(0, FindComma)
-					TypeName = .AFTList(i - 1).Name.Substring(FindComma + 1).Trim
+				For i = 1 To .RENVEVIAList.Count
+					FindComma = .RENVEVIAList(i - 1).Name.IndexOf(",")
+					SizeName = .RENVEVIAList(i - 1).Name.Substring(0, FindComma)
+					TypeName = .RENVEVIAList(i - 1).Name.Substring(FindComma + 1).Trim
 					Call GetPipeMST(PipeStandard, SizeName, TypeName, PipeMaterialIndex, CandSet_SizeIndex_1, CandSet_TypeIndex_1)
 
-					For j = .AFTList.Count To i + 1 Step - 1
-						FindComma = .AFTList(j - 1).Name.IndexOf(",")
-						SizeName = .AFTList(j - 1).Name.Substring(0, FindComma)
-						TypeName = .AFTList(j - 1).Name.Substring(FindComma + 1).Trim
+					For j = .RENVEVIAList.Count To i + 1 Step - 1
+						FindComma = .RENVEVIAList(j - 1).Name.IndexOf(",")
+						SizeName = .RENVEVIAList(j - 1).Name.Substring(0, FindComma)
+						TypeName = .RENVEVIAList(j - 1).Name.Substring(FindComma + 1).Trim
 						Call GetPipeMST(PipeStandard, SizeName, TypeName, PipeMaterialIndex, CandSet_SizeIndex_2, CandSet_TypeIndex_2)
 
 						With PipeMaterialList(PipeMaterialIndex)
@@ -559,10 +559,10 @@ Partial Friend Class CreateCandidateSet_Form
                                             'Now we know we have an equivalent duct size pair
                                             If (.PipeSize(CandSet_SizeIndex_2).PipeType(CandSet_TypeIndex_2).NonCylinder2 > .PipeSize(CandSet_SizeIndex_1).PipeType(CandSet_TypeIndex_1).NonCylinder2) Then
                                                 'Remove pipe item 2 because it has a larger height
-                                                LST_PipeDataSet.AFTList.Remove(LST_PipeDataSet.AFTList(j - 1))
+                                                LST_PipeDataSet.RENVEVIAList.Remove(LST_PipeDataSet.RENVEVIAList(j - 1))
                                             Else
                                                 'Remove pipe item 1 because it has a larger or equal height
-                                                LST_PipeDataSet.AFTList.Remove(LST_PipeDataSet.AFTList(i - 1))
+                                                LST_PipeDataSet.RENVEVIAList.Remove(LST_PipeDataSet.RENVEVIAList(i - 1))
                                             End If
 
                                             'Mark that we have a match
@@ -621,8 +621,8 @@ Partial Friend Class CreateCandidateSet_Form
 		Dim num_unique_widths As Integer
 		Dim num_unique_heights As Integer
 		' Indexed by 1-based list position, matching i below. An entry whose lookup fails keeps 0.
-		Dim cur_width(LST_PipeDataSet.AFTList.Count) As Single
-		Dim cur_height(LST_PipeDataSet.AFTList.Count) As Single
+		Dim cur_width(LST_PipeDataSet.RENVEVIAList.Count) As Single
+		Dim cur_height(LST_PipeDataSet.RENVEVIAList.Count) As Single
 		Dim conversion_factor_to_feet As Single
 		Dim width As Single
 		
@@ -630,7 +630,7 @@ Partial Friend Class CreateCandidateSet_Form
 		cur_pipe_shape = PipeMaterialList(GetMatNameIndex(StandardName)).Geometry
 		If Not cur_pipe_shape = 4 Then Exit Sub
 		
-		If LST_PipeDataSet.AFTList.Count = 0 Then Exit Sub
+		If LST_PipeDataSet.RENVEVIAList.Count = 0 Then Exit Sub
 
 		Dim PreviousMouseCursor As System.Windows.Forms.Cursor
 		PreviousMouseCursor = System.Windows.Forms.Cursor.Current
@@ -641,10 +641,10 @@ Partial Friend Class CreateCandidateSet_Form
 		'Step through list and find all the unique widths and heights
 		'width, height combinations.
 		With LST_PipeDataSet
-			For i = 1 To .AFTList.Count
-				FindComma = .AFTList(i - 1).Name.IndexOf(",")
-				SizeName = .AFTList(i - 1).Name.Substring(0, FindComma)
-				TypeName = .AFTList(i - 1).Name.Substring(FindComma + 1).Trim
+			For i = 1 To .RENVEVIAList.Count
+				FindComma = .RENVEVIAList(i - 1).Name.IndexOf(",")
+				SizeName = .RENVEVIAList(i - 1).Name.Substring(0, FindComma)
+				TypeName = .RENVEVIAList(i - 1).Name.Substring(FindComma + 1).Trim
 				Call GetPipeMST(StandardName, SizeName, TypeName, larger_index, smaller_index, type_index)
 				If larger_index > 0 And smaller_index > 0 And type_index > 0 Then
 					FoundUniqueWidth = False
@@ -706,7 +706,7 @@ Partial Friend Class CreateCandidateSet_Form
 						FoundUniqueWidth = False
 						' A pair is present if any list entry is near both its width and its
 						' height, using the per-entry values saved in the first pass.
-						For i = 1 To .AFTList.Count
+						For i = 1 To .RENVEVIAList.Count
 							If NearRealNumbers(cur_width(i), unique_width(j)) And NearRealNumbers(cur_height(i), unique_height(k)) Then
 								FoundUniqueWidth = True
 								Exit For
@@ -736,13 +736,13 @@ Partial Friend Class CreateCandidateSet_Form
 				If .HelpTopic = AFT_HELP_NULL_ENTRY Then .HelpTopic = HelpSource.HelpEnum.Optimizing_Duct_Systems
 				.Text = "Missing Required Duct Sizes"
 				.LBL_Header.Text = "Missing Duct Size Combinations That Must Be Added"
-				.LST_Info.AFTListAdd("The duct size combinations shown below do not exist in the current")
-				.LST_Info.AFTListAdd("candidate set '" & Me.LBL_ConstraintName.Text & "'.")
-				.LST_Info.AFTListAdd("These duct sizes must be added before you can use this candidate set in")
-				.LST_Info.AFTListAdd("an actual automated sizing run.")
-				.LST_Info.AFTListAdd("")
+				.LST_Info.RENVEVIAListAdd("The duct size combinations shown below do not exist in the current")
+				.LST_Info.RENVEVIAListAdd("candidate set '" & Me.LBL_ConstraintName.Text & "'.")
+				.LST_Info.RENVEVIAListAdd("These duct sizes must be added before you can use this candidate set in")
+				.LST_Info.RENVEVIAListAdd("an actual automated sizing run.")
+				.LST_Info.RENVEVIAListAdd("")
 				For i = 1 To NumValidSizeRanges
-					.LST_Info.AFTListAdd(VSR(i))
+					.LST_Info.RENVEVIAListAdd(VSR(i))
 				Next i
 				Dim dlgResult As System.Windows.Forms.DialogResult
 				dlgResult = .ShowDialog(Me)
@@ -757,7 +757,7 @@ Partial Friend Class CreateCandidateSet_Form
 		If EXE_Mode Then On Error Resume Next
 		
 		'Exit if a valid Pipe Candidate set is not selected
-		If LST_PipeDataSet.AFTList.Count < 1 Then Exit Sub
+		If LST_PipeDataSet.RENVEVIAList.Count < 1 Then Exit Sub
 		
 		'Current selected range index
 		Dim PreviousIndex As Long = CurrentCandidateSetIndex
@@ -788,7 +788,7 @@ Partial Friend Class CreateCandidateSet_Form
                     Call ValidDuctSizeRange()
                 End If
 
-                .NumDiscreteSizes = LST_PipeDataSet.AFTList.Count
+                .NumDiscreteSizes = LST_PipeDataSet.RENVEVIAList.Count
 
                 If .NumDiscreteSizes > 0 Then
                     ' DiscreteSizeList is 1-based: ReDim to n gives elements 0 to n, and element 0
@@ -802,9 +802,9 @@ Partial Friend Class CreateCandidateSet_Form
                             ' Names have the form "Size, Type". The size is the text before the
                             ' first comma and the type is the trimmed rest, so "2 in, Sch 40"
                             ' gives "2 in" and "Sch 40".
-                            j = LST_PipeDataSet.AFTList(i - 1).Name.IndexOf(",")
-                            .MSize = LST_PipeDataSet.AFTList(i - 1).Name.Substring(0, j)
-                            .MType = LST_PipeDataSet.AFTList(i - 1).Name.Substring(j + 1).Trim
+                            j = LST_PipeDataSet.RENVEVIAList(i - 1).Name.IndexOf(",")
+                            .MSize = LST_PipeDataSet.RENVEVIAList(i - 1).Name.Substring(0, j)
+                            .MType = LST_PipeDataSet.RENVEVIAList(i - 1).Name.Substring(j + 1).Trim
                             ' Stored in feet, as are the duct width and height below.
                             .TrueDiameter = GetMaterialID_Feet(PipeSizeRange(CInt(PreviousIndex)).Material, .MSize, .MType)
                             If tmp_Geometry = 4 Then
@@ -924,7 +924,7 @@ Partial Friend Class CreateCandidateSet_Form
 	End Sub
 	'------------------------------------------------------------------------------------------------------------------------------------------
 	Private Sub BTN_Select_Delete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Select_Delete.Click
-		LST_PipeDataSet.AFTDeleteSelectedItems()
+		LST_PipeDataSet.RENVEVIADeleteSelectedItems()
 		SortDataSetByDiameter()
 	End Sub
 	'------------------------------------------------------------------------------------------------------------------------------------------

@@ -72,7 +72,7 @@ Partial Class CreateCvVsTime_Form
     Me.FRM_CvTimeControls = New System.Windows.Forms.Panel()
     Me.BTN_EditPctOpenGrid = New AFTButtonSplit()
     Me.BTN_EditCVTimeGrid = New AFTButtonSplit()
-    Me.cmb_PreDefinedValues = New AFTComboBox()
+    Me.cmb_PreDefinedValues = New RENVEVIAComboBox()
     CType(Me.GRD_CvVsOpenPercent, System.ComponentModel.ISupportInitialize).BeginInit()
     CType(Me.GRD_CvVsTime, System.ComponentModel.ISupportInitialize).BeginInit()
     Me.FRM_TransientType.SuspendLayout()
@@ -673,7 +673,7 @@ Partial Class CreateCvVsTime_Form
   Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
   Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
   Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents cmb_PreDefinedValues As AFTComboBox
+  Friend WithEvents cmb_PreDefinedValues As RENVEVIAComboBox
   Friend WithEvents OPT_Type_PreDefined As RadioButton
   Public WithEvents BTN_EditCVTimeGrid As AFTButtonSplit
   Public WithEvents BTN_EditPctOpenGrid As AFTButtonSplit

@@ -246,7 +246,7 @@ Friend Class CreateCvVsTime_Form
           ' This handler resets the combo to index 0 and disables it. The selection made next
           ' therefore does not fill the grid; filling waits for a full-open value to be typed.
           OPT_TypePreDefined_CheckedChanged(Nothing, Nothing)
-          cmb_PreDefinedValues.AFTListSetSelectedItem(OpenPctProf, True)
+          cmb_PreDefinedValues.RENVEVIAListSetSelectedItem(OpenPctProf, True)
         Case -1
 
           OPT_Type_PreDefined.Visible = False
@@ -858,7 +858,7 @@ Friend Class CreateCvVsTime_Form
       OpenPctProfile = OpenPctProfileEnum.OpenPctProfileOptionUserDefined
     ElseIf Me.OPT_Type_PreDefined.Checked Then
       ' In predefined mode, the combo's value is the profile enum itself.
-      OpenPctProfile = CType(cmb_PreDefinedValues.AFTListSelectedValue, OpenPctProfileEnum)
+      OpenPctProfile = CType(cmb_PreDefinedValues.RENVEVIAListSelectedValue, OpenPctProfileEnum)
     End If
 
     Me.DialogResult = DialogResult.OK
@@ -1232,7 +1232,7 @@ Friend Class CreateCvVsTime_Form
     ' cmb_PreDefinedValues is Sorted, so the items appear alphabetically. Index 0 is the first
     ' name in that order, not the first profile added.
     For Each PreDefProf As OpenPctProfilesValues In PreDefinedCVVsOpenPctValuesList.Values
-      Me.cmb_PreDefinedValues.AFTListAdd(PreDefProf.Name, CInt(PreDefProf.OpenPctProfile))
+      Me.cmb_PreDefinedValues.RENVEVIAListAdd(PreDefProf.Name, CInt(PreDefProf.OpenPctProfile))
     Next
     Me.cmb_PreDefinedValues.BindEnd()
 
@@ -1280,7 +1280,7 @@ Friend Class CreateCvVsTime_Form
     If Me.cmb_PreDefinedValues.Enabled Then
       GRD_CvVsOpenPercent.Clear()
       SetCvVsOpenPercentGridHeaders()
-      Dim OpenPctProfVals As OpenPctProfilesValues = PreDefinedCVVsOpenPctValuesList(CType(Me.cmb_PreDefinedValues.AFTListSelectedValue, OpenPctProfileEnum))
+      Dim OpenPctProfVals As OpenPctProfilesValues = PreDefinedCVVsOpenPctValuesList(CType(Me.cmb_PreDefinedValues.RENVEVIAListSelectedValue, OpenPctProfileEnum))
 
       ' The full-open box must hold a number whenever the combo is enabled.
       Me.FullOpenCv = CSingle(Me.TXT_FullOpenLoss.Text)

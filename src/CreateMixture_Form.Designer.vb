@@ -38,7 +38,7 @@ Partial Class CreateMixture_Form
 	Public WithEvents Frame2 As System.Windows.Forms.GroupBox
 	Public WithEvents BTN_Search As System.Windows.Forms.Button
 	Public WithEvents BTN_AddtoMixture As System.Windows.Forms.Button
-	Public WithEvents CMB_Fraction As CodeBase.AFTComboBox
+	Public WithEvents CMB_Fraction As CodeBase.RENVEVIAComboBox
 	Public WithEvents LVW_AvailableFluids As System.Windows.Forms.ListView
 	Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents LBL_Fraction As System.Windows.Forms.Label
@@ -71,7 +71,7 @@ Partial Class CreateMixture_Form
         Me.Frame1 = New System.Windows.Forms.GroupBox
         Me.BTN_Search = New System.Windows.Forms.Button
         Me.BTN_AddtoMixture = New System.Windows.Forms.Button
-        Me.CMB_Fraction = New CodeBase.AFTComboBox
+        Me.CMB_Fraction = New CodeBase.RENVEVIAComboBox
         Me.LVW_AvailableFluids = New System.Windows.Forms.ListView
         Me.Label3 = New System.Windows.Forms.Label
         Me.LBL_Fraction = New System.Windows.Forms.Label

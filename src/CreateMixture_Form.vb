@@ -1002,7 +1002,7 @@ Friend Class CreateMixture_Form
             ' Offers 5, 10, and so on up to 100 percent.
             For Index = 1 To 20
                 'Add item with not associated data (-1)
-                .AFTListAdd(ToSTR(5 * Index), -1)
+                .RENVEVIAListAdd(ToSTR(5 * Index), -1)
             Next
             .BindEnd()
             .Text = "100"

@@ -432,7 +432,7 @@ Partial Friend Class CurveFit_Form
                     ' The units come from row 2 of the flow column, so the grid's units row must
                     ' be filled before this runs. A runout of zero or less is stored as -1 with
                     ' units "None".
-                    .RunoutFlowUnits = GetAFTInternalUnit(FlowParameterUnitType(FlowType), CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, GetGridColForDataType(colDataTypeEnum.colDataTypeVolMassFlow))))
+                    .RunoutFlowUnits = GetRENVEVIAInternalUnit(FlowParameterUnitType(FlowType), CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, GetGridColForDataType(colDataTypeEnum.colDataTypeVolMassFlow))))
                 Else
                     .RunoutFlow = -1.0!
                     .RunoutFlowUnits = "None"
@@ -450,7 +450,7 @@ Partial Friend Class CurveFit_Form
                 .BEPUserUnits = "None"
             Else
                 .BEPUser = CommonNumbers.CSingle(TXT_BEP.Text, False, False)
-                .BEPUserUnits = GetAFTInternalUnit(FlowParameterUnitType(FlowType), CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, GetGridColForDataType(colDataTypeEnum.colDataTypeVolMassFlow))))
+                .BEPUserUnits = GetRENVEVIAInternalUnit(FlowParameterUnitType(FlowType), CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, GetGridColForDataType(colDataTypeEnum.colDataTypeVolMassFlow))))
             End If
 
             Dim tsng As Single
@@ -469,7 +469,7 @@ Partial Friend Class CurveFit_Form
                     Else
                         ' With none of the none, user or API 610 options checked, the source type
                         ' is the selected value of the HI standard list.
-                        .PORSourceType = CMB_HIStandard.AFTListSelectedValue()
+                        .PORSourceType = CMB_HIStandard.RENVEVIAListSelectedValue()
                     End If
                 End If
                 ' TryParse only decides whether the entry is numeric and positive. The stored POR
@@ -550,9 +550,9 @@ Partial Friend Class CurveFit_Form
                     ' The label text must contain a colon. Only the part after the first colon,
                     ' trimmed, is taken as the unit name, and without a colon, element 1 of the
                     ' split does not exist and the indexing throws.
-                    .AORFlowUnits = GetAFTInternalUnit(FlowParameterUnitType(FlowType), LBL_AORFlowUnits.Text.Split(":"c)(1).Trim)
+                    .AORFlowUnits = GetRENVEVIAInternalUnit(FlowParameterUnitType(FlowType), LBL_AORFlowUnits.Text.Split(":"c)(1).Trim)
                 Else
-                    .AORFlowUnits = GetAFTInternalUnit(FlowParameterUnitType(FlowType), LBL_AORFlowUnitsLower.Text)
+                    .AORFlowUnits = GetRENVEVIAInternalUnit(FlowParameterUnitType(FlowType), LBL_AORFlowUnitsLower.Text)
                 End If
             End If
         End With

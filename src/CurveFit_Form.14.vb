@@ -4,8 +4,6 @@ Imports C1.Win.C1FlexGrid
 Partial Friend Class CurveFit_Form
 	Inherits System.Windows.Forms.Form
 
-	Private Property PumpConfigDataStatus As ConfigStatus
-
 	Private Sub BTN_PerformCurveFit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_PerformCurveFit.Click
 		Dim Order As Integer
 		Dim DataLen As Integer
@@ -209,7 +207,7 @@ Partial Friend Class CurveFit_Form
 								' scaled to Pa-sec, stored internally in lbm/(sec-ft) and
 								' converted back for display.
 								Dim Kval As Double = 10 ^ TempCoef(0)
-								Kval = Kval * ConvertPressure(1, GetAFTInternalUnit(12, GRD_Data.TextMatrix(2, 2)), "Pascals") * GetConversionFactor(39, GetAFTInternalUnit(39, GRD_Data.TextMatrix(2, 1)), "1/seconds")
+								Kval = Kval * ConvertPressure(1, GetRENVEVIAInternalUnit(12, GRD_Data.TextMatrix(2, 2)), "Pascals") * GetConversionFactor(39, GetRENVEVIAInternalUnit(39, GRD_Data.TextMatrix(2, 1)), "1/seconds")
 								KPowerLaw_lbm_p_sec_ft = Kval * Convert_To_lbm_p_sec_ft("Pa-sec")
 								Kval = KPowerLaw_lbm_p_sec_ft * Convert_From_lbm_p_sec_ft(NSL_ViscUnits_k)
 								BaseTemp = "K = " & FormattedNumber(Kval, Kval, Kval, 4) & " " & GetCustomDisplayUnit(19, NSL_ViscUnits_k)
@@ -218,13 +216,13 @@ Partial Friend Class CurveFit_Form
 								DataChartDefinition(0).Title = BaseTemp
 							Else 'Bingham Plastic
 								Dim Svalue As Double = TempCoef(0)
-								Svalue *= ConvertPressure(1, GetAFTInternalUnit(12, GRD_Data.TextMatrix(2, 2)), "Pascals")
+								Svalue *= ConvertPressure(1, GetRENVEVIAInternalUnit(12, GRD_Data.TextMatrix(2, 2)), "Pascals")
 								' The yield stress is kept in psia, and only the title shows it in
 								' NSL_ViscUnits_n.
 								SyBinghamPsia = ConvertPressure(Svalue, "Pascals", "psia")
 								Svalue = ConvertPressure(Svalue, "Pascals", NSL_ViscUnits_n)
 								Dim RCValue As Double = TempCoef(1)
-								RCValue = RCValue * ConvertPressure(1, GetAFTInternalUnit(12, GRD_Data.TextMatrix(2, 2)), "Pascals") * GetConversionFactor(39, GetAFTInternalUnit(39, GRD_Data.TextMatrix(2, 1)), "1/seconds")
+								RCValue = RCValue * ConvertPressure(1, GetRENVEVIAInternalUnit(12, GRD_Data.TextMatrix(2, 2)), "Pascals") * GetConversionFactor(39, GetRENVEVIAInternalUnit(39, GRD_Data.TextMatrix(2, 1)), "1/seconds")
 								RcBingham_lbm_p_sec_ft = RCValue * Convert_To_lbm_p_sec_ft("Pa-sec")
 								RCValue = RcBingham_lbm_p_sec_ft * Convert_From_lbm_p_sec_ft(NSL_ViscUnits_k)
 								BaseTemp = "µp = " & FormattedNumber(RCValue, RCValue, RCValue, 4) & " " & GetCustomDisplayUnit(19, NSL_ViscUnits_k)
@@ -238,11 +236,11 @@ Partial Friend Class CurveFit_Form
 							ColCurveFitConstants(4).ConstVal(1) = TempCoef(1)
 						Case formusageEnum.formusageNSLHerschelBulkley
 							Dim Tovalue As Double = TempCoef(0)
-							Tovalue *= ConvertPressure(1, GetAFTInternalUnit(6, GRD_Data.TextMatrix(2, 2)), "Pascals")
+							Tovalue *= ConvertPressure(1, GetRENVEVIAInternalUnit(6, GRD_Data.TextMatrix(2, 2)), "Pascals")
 							SyHerschelPsia = ConvertPressure(Tovalue, "Pascals", "psia")
 							Tovalue = ConvertPressure(Tovalue, "Pascals", NSL_ViscUnits_HB)
 							Dim Kval As Double = TempCoef(1)
-							Kval = Kval * ConvertPressure(1, GetAFTInternalUnit(6, GRD_Data.TextMatrix(2, 2)), "Pascals") * GetConversionFactor(39, GetAFTInternalUnit(39, GRD_Data.TextMatrix(2, 1)), "1/seconds")
+							Kval = Kval * ConvertPressure(1, GetRENVEVIAInternalUnit(6, GRD_Data.TextMatrix(2, 2)), "Pascals") * GetConversionFactor(39, GetRENVEVIAInternalUnit(39, GRD_Data.TextMatrix(2, 1)), "1/seconds")
 							KPowerLaw_lbm_p_sec_ft = Kval * Convert_To_lbm_p_sec_ft("Pa-sec")
 							Kval = KPowerLaw_lbm_p_sec_ft * Convert_From_lbm_p_sec_ft(NSL_ViscUnits_k)
 							BaseTemp = "K = " & FormattedNumber(Kval, Kval, Kval, 4) & " " & GetCustomDisplayUnit(19, NSL_ViscUnits_k)

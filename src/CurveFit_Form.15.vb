@@ -28,7 +28,7 @@ Partial Friend Class CurveFit_Form
         Dim DataExists As Boolean
         Dim DataColCount As Integer
         Dim k As Integer
-        Dim GraphObj As AFTGraph
+        Dim GraphObj As RENVEVIAGraph
         Dim StartPoint As Integer
         Dim EndPoint As Integer
         Dim txtMAxTextBoxCtrl As System.Windows.Forms.TextBox

@@ -26,7 +26,7 @@ Partial Friend Class CurveFit_Form
 
 #Region "Form Procedures"
 
-    Private Sub BTN_PrintGraph_Click(gra As AFTGraph)
+    Private Sub BTN_PrintGraph_Click(gra As RENVEVIAGraph)
         Dim printForm As New Print_Form()
         Dim diagram As New AFTDiagram()
         Dim graphImage As New Northwoods.Go.GoImage()

@@ -9,8 +9,6 @@ Partial Friend Class CurveFit_Form
 	Inherits System.Windows.Forms.Form
 	
 	
-    Private Property PumpConfigDataStatus As ConfigStatus
-	
 	Private Sub BTN_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Cancel.Click
         DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()

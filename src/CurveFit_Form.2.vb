@@ -9,7 +9,7 @@ Partial Friend Class CurveFit_Form
     ''' old object and attaches them to the new one, so replace controls through these fields.
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As Timer
-    Public WithEvents CMB_FluidPropertyIndependentVariable As AFTComboBox
+    Public WithEvents CMB_FluidPropertyIndependentVariable As RENVEVIAComboBox
     Public WithEvents TXT_MaxTemp As TextBox
     Public WithEvents TXT_MinTemp As TextBox
     Public WithEvents LBL_MaxTemp As Label
@@ -24,8 +24,6 @@ Partial Friend Class CurveFit_Form
     Public WithEvents BTN_Select_None As Button
     Public WithEvents BTN_Select_All As Button
     Public WithEvents BTN_Select_Invert As Button
-    Public WithEvents LST_CurveFitComponents As AFTCheckedListBox
-    Public WithEvents LST_CurveFitType As AFTListBox
     Public WithEvents BTN_PerformCurveFit As Button
     Public WithEvents LBL_CurveOrder As Label
     Public WithEvents LBL_CurveFitType As Label
@@ -36,7 +34,7 @@ Partial Friend Class CurveFit_Form
     Public WithEvents IMG_Equation As PictureBox
     Public WithEvents LBL_RawData As Label
     Public WithEvents _FRM_TabFolder_0 As Panel
-    Public WithEvents TAB_PumpData As AFTTabPage
+    Public WithEvents TAB_PumpData As RENVEVIATabPage
     Public WithEvents TXT_D50 As TextBox
     Public WithEvents TXT_D85 As TextBox
     Public WithEvents CHK_UseMeshData As CheckBox

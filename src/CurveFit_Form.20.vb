@@ -483,7 +483,7 @@ Partial Friend Class CurveFit_Form
                 ' Only unit types 3 and 4 of this family are offered, and only when active.
                 For LoopCounter = 3 To 4
                     If .UnitType(LoopCounter).Status = eUnitStatus.Active Then
-                        CMB_RefInletTemperatureUnits.AFTListAdd(.UnitType(LoopCounter).AlternateUnit, .UnitType(LoopCounter).Name, LoopCounter)
+                        CMB_RefInletTemperatureUnits.RENVEVIAListAdd(.UnitType(LoopCounter).AlternateUnit, .UnitType(LoopCounter).Name, LoopCounter)
                     End If
                 Next LoopCounter
             End With
@@ -491,9 +491,9 @@ Partial Friend Class CurveFit_Form
             ' Index 0 for metric and 1 otherwise assumes both units 3 and 4 were active and added
             ' in that order.
             If IsMetricDefaultUnits() Then
-                CMB_RefInletTemperatureUnits.SelectedItem = CMB_RefInletTemperatureUnits.AFTList(0)
+                CMB_RefInletTemperatureUnits.SelectedItem = CMB_RefInletTemperatureUnits.RENVEVIAList(0)
             Else
-                CMB_RefInletTemperatureUnits.SelectedItem = CMB_RefInletTemperatureUnits.AFTList(1)
+                CMB_RefInletTemperatureUnits.SelectedItem = CMB_RefInletTemperatureUnits.RENVEVIAList(1)
             End If
         Else
             Load_Pressure_Units(Me.CMB_RefInletPressureUnits)
@@ -515,8 +515,8 @@ Partial Friend Class CurveFit_Form
                         Me.OPT_UserSpecifiedInletConditions.Checked = True
                         Me.TXT_RefInletPressure.Text = .RefInletPressure
                         Me.TXT_RefInletTemperature.Text = .RefInletTemperature
-                        Me.CMB_RefInletPressureUnits.AFTListSetSelectedItem(.RefInletPressureUnits, True)
-                        Me.CMB_RefInletTemperatureUnits.AFTListSetSelectedItem(.RefInletTemperatureUnits, True)
+                        Me.CMB_RefInletPressureUnits.RENVEVIAListSetSelectedItem(.RefInletPressureUnits, True)
+                        Me.CMB_RefInletTemperatureUnits.RENVEVIAListSetSelectedItem(.RefInletTemperatureUnits, True)
                 End Select
             End With
         ElseIf Me.PressureType = Pump.ePressureParameterVariants.pressureOutletStagnationPressureRatio Then
@@ -529,7 +529,7 @@ Partial Friend Class CurveFit_Form
             ' for temperature below.
             If UnitsExist(FormJctObj.JPump.RefInletPressureUnits) Then
                 TXT_RefInletPressure.Text = FormJctObj.JPump.RefInletPressure
-                CMB_RefInletPressureUnits.AFTListSetSelectedItem(FormJctObj.JPump.RefInletPressureUnits, True)
+                CMB_RefInletPressureUnits.RENVEVIAListSetSelectedItem(FormJctObj.JPump.RefInletPressureUnits, True)
             End If
             LBL_RefInletTemperature.Text = "Inlet Stagnation Temperature"
             LBL_RefInletTemperature.Width = 145
@@ -538,7 +538,7 @@ Partial Friend Class CurveFit_Form
             CMB_RefInletTemperatureUnits.Left = 240
             If UnitsExist(FormJctObj.JPump.RefInletTemperatureUnits) Then
                 TXT_RefInletTemperature.Text = FormJctObj.JPump.RefInletTemperature
-                CMB_RefInletTemperatureUnits.AFTListSetSelectedItem(FormJctObj.JPump.RefInletTemperatureUnits, True)
+                CMB_RefInletTemperatureUnits.RENVEVIAListSetSelectedItem(FormJctObj.JPump.RefInletTemperatureUnits, True)
             End If
         Else
             ' A turbine always uses no density correction, whatever the junction holds.
@@ -554,7 +554,7 @@ Partial Friend Class CurveFit_Form
                         Case GlobalDeclarations.refdensityEnum.UserSpecified
                             OPT_UserSpecified.Checked = True
                             TXT_UserRefDensity.Text = .RefDensityUserValue
-                            CMB_UserRefDensityUnits.AFTListSetSelectedItem(.RefDensityUserUnits, True)
+                            CMB_UserRefDensityUnits.RENVEVIAListSetSelectedItem(.RefDensityUserUnits, True)
                     End Select
                 End With
             End If

@@ -19,43 +19,8 @@ Imports RENVEVIA_Mod.RENVEVIA_Support
 Partial Friend Class CurveFit_Form
     Inherits Form
 
-    Friend RawDataObj As CodeBase.RawDataSet
-    Private mvarNumPumpConfigs As Integer
-    Private mvarPumpConfig() As CodeBase.PumpConfig
-    Friend HelpContextID As CodeBase.HelpSource.HelpEnum
-
-    Private mvarMaxGraphX As Single
-    Private LoadFlag As Boolean
-    Private NumDataCols As Integer
-    Private ColUnitFamily() As Integer
-    Private ColDependantType() As colDependantTypeEnum
-    Private ColYRawDataIndex() As Integer
-    Private ColCurveFitConstants() As CurveFitConstStruct
-    Private FirstDataRowOffset As Integer
-
-    Private mvarFormUsageType As formusageEnum
-
-    Public WithEvents TXT_MaxTemp As System.Windows.Forms.TextBox
-    Public WithEvents TXT_MinTemp As System.Windows.Forms.TextBox
-    Public WithEvents BTN_Select_All As System.Windows.Forms.Button
     Public WithEvents LST_CurveFitComponents As CodeBase.RENVEVIACheckedListBox
     Public WithEvents LST_CurveFitType As CodeBase.RENVEVIAListBox
-    Public WithEvents GRD_Data As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TXT_D50 As System.Windows.Forms.TextBox
-    Public WithEvents TXT_D85 As System.Windows.Forms.TextBox
-    Public WithEvents GRD_MeshData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TXT_RunoutFlowRate As System.Windows.Forms.TextBox
-    Public WithEvents TXT_MaterialDensity As System.Windows.Forms.TextBox
-    Public WithEvents TXT_Name As System.Windows.Forms.TextBox
-    Public WithEvents CMB_D50_Units As CodeBase.SelteVel
-    Public WithEvents CMB_MaterialDensityUnits As CodeBase.SelteVel
-    Public WithEvents CMB_ImpellerDia As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_RPM As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_IGV_Angle As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_CorrectedSpeed As CodeBase.RENVEVIAComboBox
-    Friend WithEvents TXT_D100 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_MeshDataType As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_DataBase As CodeBase.RENVEVIAComboBox
 
     Friend Sub XferheckValveDecelDataFromForm(ByRef SourceDecelData As RawDataSet, ByRef LocalCurveFitType As curvefittypeEnums, ByRef LocalNumCurveFitConsts As Integer, ByRef LocalCurveFitConstant() As Single, ByRef LocalMaxGraphX As Single)
         ' In EXE mode a failing statement is skipped and the rest still runs, including the cursor

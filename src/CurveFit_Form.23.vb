@@ -55,7 +55,7 @@ Partial Friend Class CurveFit_Form
         LoadUserEngDBCombo(CMB_DataBase, 0, True)
 
         ' A source fluid must be passed, because its database number is read here without a check.
-        CMB_DataBase.AFTListSetSelectedItem(SourceFluidObj.DBSourceNum, True)
+        CMB_DataBase.RENVEVIAListSetSelectedItem(SourceFluidObj.DBSourceNum, True)
 
         If LocalEditMode Then
             CMB_DataBase.Enabled = False
@@ -102,7 +102,7 @@ Partial Friend Class CurveFit_Form
             mvarFluidObj.IndependentVariableType = SourceFluidObj.IndependentVariableType
             ' A zero type leaves the selection made by LoadFluidPropertyIndependentTypes.
             If mvarFluidObj.IndependentVariableType Then
-                CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(mvarFluidObj.IndependentVariableType)
+                CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(mvarFluidObj.IndependentVariableType)
             End If
         End If
 
@@ -166,11 +166,11 @@ Partial Friend Class CurveFit_Form
         If LocalEditMode Then
             ' This runs the change handler again under LoadFlag, which rebuilds the fluid grid
             ' before LoadEditFluidData fills it.
-            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(mvarFluidObj.IndependentVariableType)
+            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(mvarFluidObj.IndependentVariableType)
             LoadEditFluidData()
 
         Else
-            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(0)
+            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(0)
 
             ' A new fluid starts with empty ten-point pressure grids. In edit mode,
             ' LoadEditFluidData handles these grids.
@@ -197,9 +197,9 @@ Partial Friend Class CurveFit_Form
                         Case curvefittypeEnums.curvefittypePolynomialFluid
                             ' The polynomial fluid fit is shown as list entry 1, not by its own
                             ' enum value.
-                            LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(1)
+                            LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(1)
                         Case Else
-                            LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(ColCurveFitConstants(ColIndex).CurveFitType)
+                            LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(ColCurveFitConstants(ColIndex).CurveFitType)
                     End Select
                 End If
 
@@ -467,7 +467,7 @@ ErrHand:
 
     Private Sub CMB_FluidPropertyIndependentVariable_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles CMB_FluidPropertyIndependentVariable.SelectedIndexChanged
         With mvarFluidObj 'set pressure/freeze temp/boil temp last
-            .IndependentVariableType = CMB_FluidPropertyIndependentVariable.AFTListSelectedValue()
+            .IndependentVariableType = CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue()
             ' During loading the grid is kept, because raw data may already have been written to
             ' it.
             If Not LoadFlag Then GRD_Data.Clear()
@@ -540,7 +540,7 @@ ErrHand:
         With CMB_FluidPropertyIndependentVariable
             .BindStart()
             ' Temperature is the only independent variable listed.
-            .AFTListAdd(FluidIndVarText(independentvareumEnum.Temperature, True, 0), independentvareumEnum.Temperature)
+            .RENVEVIAListAdd(FluidIndVarText(independentvareumEnum.Temperature, True, 0), independentvareumEnum.Temperature)
             .BindEnd()
             ' Selecting the first entry fires the change handler, which rebuilds the fluid grid.
             If .SelectedIndex < 0 Then .SelectedIndex = 0

@@ -297,7 +297,7 @@ Partial Friend Class CurveFit_Form
 					.CurveFitType = CType(mvarMaterialObj.CurveFitType(ColPropertyObjIndex(TempGridCol)), GlobalDeclarations.curvefittypeEnums)
 					' This runs once per column, so the list ends up showing the fit type of the
 					' last column, bulk modulus.
-					LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(.CurveFitType)
+					LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(.CurveFitType)
 					' All five slots are cleared first, so a property with fewer stored constants
 					' leaves the rest at zero. ConstVal only reaches index 4, so a stored count
 					' above five does not fit.
@@ -445,7 +445,7 @@ Partial Friend Class CurveFit_Form
 	End Function
 	
 	Private Sub ClearGraphs()
-		Dim TempGraph As AFTGraph
+		Dim TempGraph As RENVEVIAGraph
 		Dim Index As Integer
 		
 		For Index = 0 To NumDataCharts - 1
@@ -501,7 +501,7 @@ Partial Friend Class CurveFit_Form
 		
 		UsingTable = False
 		
-		Select Case CMB_FluidPropertyIndependentVariable.AFTListSelectedValue()
+		Select Case CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue()
 			' Independent variable types 0, 3, 4 and 5 work over a temperature range, so only they
 			' need the min and max limits.
 			Case 0, 3, 4, 5
@@ -541,7 +541,7 @@ Partial Friend Class CurveFit_Form
 			End With
 			MsgText = "Maximum temperature cannot be at or below absolute zero."
 			
-		ElseIf DataExistsForColumn(GetGridColForDataType(colDataTypeEnum.colDataTypeViscosity), 0) = False And Not (CMB_FluidPropertyIndependentVariable.AFTListSelectedValue() = 3 Or CMB_FluidPropertyIndependentVariable.AFTListSelectedValue() = 4 Or CMB_FluidPropertyIndependentVariable.AFTListSelectedValue() = 5) Then
+		ElseIf DataExistsForColumn(GetGridColForDataType(colDataTypeEnum.colDataTypeViscosity), 0) = False And Not (CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue() = 3 Or CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue() = 4 Or CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue() = 5) Then
 			MsgText = "All viscosity constants are zero."
 			
 		ElseIf DataExistsForColumn(GetGridColForDataType(colDataTypeEnum.colDataTypeSpecificHeat), 0) = False Then
@@ -573,7 +573,7 @@ Partial Friend Class CurveFit_Form
 			TXT_Name.Text = mvarFluidObj.FluidName
 			EnableTextBox(TXT_Name, False, False, False)
 
-			CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(mvarFluidObj.IndependentVariableType)
+			CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(mvarFluidObj.IndependentVariableType)
 
 			Select Case mvarFluidObj.IndependentVariableType
 				' Only range-based types carry min and max temperatures. Types 1 and 2 leave those
@@ -599,14 +599,14 @@ Partial Friend Class CurveFit_Form
 					.GRD_PressEnthalpy.TextMatrix(TempIndex + 1, 1) = mvarFluidObj.EnthalpyTablePressurePoint(TempIndex)
 				Next TempIndex
 			End If
-			If UnitsExist(mvarFluidObj.Pressure_EnthalpyUnits) Then CMB_PressEnthUnits.AFTListSetSelectedItem(mvarFluidObj.Pressure_EnthalpyUnits, True)
+			If UnitsExist(mvarFluidObj.Pressure_EnthalpyUnits) Then CMB_PressEnthUnits.RENVEVIAListSetSelectedItem(mvarFluidObj.Pressure_EnthalpyUnits, True)
 
 			If mvarFluidObj(9) Then
 				For TempIndex = 0 To mvarFluidObj.NumPressure_DensityCurves - 1
 					.GRD_PressDensity.TextMatrix(TempIndex + 1, 1) = mvarFluidObj.DensityTablePressurePoint(TempIndex)
 				Next TempIndex
 			End If
-			If UnitsExist(mvarFluidObj.Pressure_DensityUnits) Then CMB_PressDensityUnits.AFTListSetSelectedItem(mvarFluidObj.Pressure_DensityUnits, True)
+			If UnitsExist(mvarFluidObj.Pressure_DensityUnits) Then CMB_PressDensityUnits.RENVEVIAListSetSelectedItem(mvarFluidObj.Pressure_DensityUnits, True)
 
 			SetConstantGridHeaders()
 

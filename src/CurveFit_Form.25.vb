@@ -577,7 +577,7 @@ OnErrorExit:
     Private Function getCurveType() As curvefittypeEnums
         Dim iCurveFitChoice As curvefittypeEnums
 
-        iCurveFitChoice = CType(CType(LST_CurveFitType.SelectedItem, RENVEVIAListItem).Value, curvefittypeEnums)
+        iCurveFitChoice = CType(CType(LST_CurveFitType.SelectedItem, AFTListItem).Value, curvefittypeEnums)
         ' Fluid property fits use the fluid variant of the polynomial; a Constant choice is
         ' replaced by the first list entry when the list is not empty.
         If (Me.mvarFormUsageType = formusageEnum.formusageFluidProperties) And _

@@ -316,8 +316,8 @@ Partial Friend Class CurveFit_Form
         Dim ColIndex As Integer = GetGridColForDataType(CurveDataType)
         Dim ListIndex As Integer
         With LST_CurveFitComponents
-            For ListIndex = 0 To .AFTList.Count - 1
-                If .AFTList(ListIndex).Value = ColIndex Then
+            For ListIndex = 0 To .RENVEVIAList.Count - 1
+                If .RENVEVIAList(ListIndex).Value = ColIndex Then
                     GetCurveFitIndexForType = ListIndex
                     Exit Function
                 End If
@@ -371,20 +371,20 @@ Partial Friend Class CurveFit_Form
     ''' -4. Each item's Value is its code. The first item is selected only when SetListIndex is True
     ''' and the list is not empty.
     ''' </summary>
-    Private Sub LoadCurveFitTypes(ByRef ListName As AFTListBox, Optional ByRef SpecialType As Integer = 0, Optional ByRef SetListIndex As Boolean = True)
+    Private Sub LoadCurveFitTypes(ByRef ListName As RENVEVIAListBox, Optional ByRef SpecialType As Integer = 0, Optional ByRef SetListIndex As Boolean = True)
         Dim Index As Integer
         With ListName
             ' Items are added between BindStart and BindEnd, so the list is rebuilt as one batch.
             .BindStart()
             If SpecialType = 0 Then
                 For Index = 1 To 2
-                    .AFTListAdd(GetCurveFitTypeText(Index), Index)
+                    .RENVEVIAListAdd(GetCurveFitTypeText(Index), Index)
                 Next Index
             Else
-                .AFTListAdd(GetCurveFitTypeText(SpecialType), SpecialType)
+                .RENVEVIAListAdd(GetCurveFitTypeText(SpecialType), SpecialType)
             End If
             .BindEnd()
-            If SetListIndex And .AFTList.Count > 0 Then
+            If SetListIndex And .RENVEVIAList.Count > 0 Then
                 .SelectedIndex = 0
             End If
         End With

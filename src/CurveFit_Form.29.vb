@@ -24,7 +24,7 @@ Partial Friend Class CurveFit_Form
         With CurrentFluidObj
 
             'BELOW DATABASE SECTION NOT DONE FROM RAW DATA OBJECT
-            .DBSourceNum = CMB_DataBase.AFTListSelectedValue
+            .DBSourceNum = CMB_DataBase.RENVEVIAListSelectedValue
             .FluidName = TXT_Name.Text.Trim
             .FluidName = Clean_String(.FluidName, Nothing)
 
@@ -38,7 +38,7 @@ Partial Friend Class CurveFit_Form
                     .MinTemp = CSng(TXT_MinTemp.Text)
                     ' TEMPERATURE UNITS COME FROM THE UNITS ROW OF THE DATA GRID (ROW 2) IN THE
                     ' INDEPENDENT VARIABLE COLUMN (COLUMN 1).
-                    .TemperatureUnits = GetAFTInternalUnit(UnitsEnum.unitsTemperature, CStr(GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 2, 1)))
+                    .TemperatureUnits = GetRENVEVIAInternalUnit(UnitsEnum.unitsTemperature, CStr(GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 2, 1)))
                     'IF CHANGING FROM NORMALIZED FLOW RATE VERSUS TO TEMPERATURE AS THE INDEPENDENT VARIABLE IT IS NECESSARY TO
                     'ASSIGN DUMMY VALUES FOR MIN AND MAX TEMPERATURE SO THE CONVERSION TO SI UNITS AND BACK TO ENGLISH UNITS DOES
                     'NOT ASSIGN TMIN AND TMAX VALUES INCORRECTLY
@@ -69,7 +69,7 @@ Partial Friend Class CurveFit_Form
                     ' UNITS ARE READ FROM GRID ROW 2 ONLY WHEN THE COLUMN HOLDS DATA. A COLUMN
                     ' WITH NO DATA GETS "None".
                     If DataExistsForColumn(ColNum, 0) Then
-                        .PropertyUnits(I) = GetAFTInternalUnit(ColUnitFamily(ColNum), CStr(GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 2, ColNum)))
+                        .PropertyUnits(I) = GetRENVEVIAInternalUnit(ColUnitFamily(ColNum), CStr(GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 2, ColNum)))
                     Else
                         .PropertyUnits(I) = "None"
                     End If
@@ -174,7 +174,7 @@ Partial Friend Class CurveFit_Form
                 .PcUnits = "None"
             Else
                 .PC = CSingle(GRD_FluidConstants.TextMatrix(3, 1), False, False)
-                .PcUnits = GetAFTInternalUnit(UnitsEnum.unitsPressure, GRD_FluidConstants.TextMatrix(3, 2))
+                .PcUnits = GetRENVEVIAInternalUnit(UnitsEnum.unitsPressure, GRD_FluidConstants.TextMatrix(3, 2))
             End If
             ' SAME RULE AS CRITICAL PRESSURE: A BLANK CRITICAL TEMPERATURE IS STORED AS ZERO WITH
             ' "None" UNITS.
@@ -183,7 +183,7 @@ Partial Friend Class CurveFit_Form
                 .TcUnits = "None"
             Else
                 .TC = CSingle(GRD_FluidConstants.TextMatrix(4, 1), False, False)
-                .TcUnits = GetAFTInternalUnit(UnitsEnum.unitsTemperature, GRD_FluidConstants.TextMatrix(4, 2))
+                .TcUnits = GetRENVEVIAInternalUnit(UnitsEnum.unitsTemperature, GRD_FluidConstants.TextMatrix(4, 2))
             End If
             .AcentricFactor = CSingle(GRD_FluidConstants.TextMatrix(5, 1), False, False)
             'UNITS CAN NOT BE CHOSEN FOR ACENTRIC FACTOR
@@ -569,7 +569,7 @@ Partial Friend Class CurveFit_Form
     End Sub
     Private Sub CMB_HIStandard_SelectedValueChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_HIStandard.SelectedValueChanged
         ' ANY OTHER VALUE LEAVES THE LOW AND HIGH TEXT UNCHANGED.
-        Select Case CMB_HIStandard.AFTListSelectedValue
+        Select Case CMB_HIStandard.RENVEVIAListSelectedValue
             Case 1  'lowE = 70   highE = 120
                 TXT_PORLow.Text = 70
                 TXT_PORHigh.Text = 120

@@ -38,7 +38,7 @@ Partial Class CurveFit_Form
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.GRD_Data = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Me.PNL_Equation = New System.Windows.Forms.Panel
-        Me.BTN_EditGrid = New RENVEVIAButtonSplit
+        Me.BTN_EditGrid = New AFTButtonSplit
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem
@@ -146,7 +146,7 @@ Partial Class CurveFit_Form
         Me.TAB_EnthalpyData = New RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.FRM_Enthalpy = New System.Windows.Forms.GroupBox
-        Me.BTN_EditEnthalpyPressures = New RENVEVIAButtonSplit
+        Me.BTN_EditEnthalpyPressures = New AFTButtonSplit
         Me.TXT_RefEnthalpy = New System.Windows.Forms.TextBox
         Me.TXT_RefTemp = New System.Windows.Forms.TextBox
         Me.CMB_PressEnthUnits = New SelteVel
@@ -163,7 +163,7 @@ Partial Class CurveFit_Form
         Me.CMB_MaterialDensityUnits = New SelteVel
         Me.BTN_DensityConversion = New System.Windows.Forms.Button
         Me.FRM_DensityPressures = New System.Windows.Forms.GroupBox
-        Me.BTN_EditDensityPressures = New RENVEVIAButtonSplit
+        Me.BTN_EditDensityPressures = New AFTButtonSplit
         Me.CMB_PressDensityUnits = New SelteVel
         Me.GRD_PressDensity = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Me.LBL_PressDensityUnits = New System.Windows.Forms.Label
@@ -752,7 +752,7 @@ Partial Class CurveFit_Form
         'BTN_EditGrid
         '
         Me.BTN_EditGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditGrid.Image = My.Resources.Resources.renvevia16_Datasheet_Edit
+        Me.BTN_EditGrid.Image = My.Resources.Resources.aft16_Datasheet_Edit
         Me.BTN_EditGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditGrid.Location = New System.Drawing.Point(7, 11)
         Me.BTN_EditGrid.Name = "BTN_EditGrid"

@@ -320,7 +320,7 @@ Partial Friend Class CurveFit_Form
     Private Sub CMB_MeshDataType_SelectedIndexChanged(eventSender As Object, eventArgs As EventArgs) Handles CMB_MeshDataType.SelectedIndexChanged
         ' List positions 0 and 1 enable the particle-size labels and the D50 units box. Position 2
         ' disables the labels. The grid is rebuilt in every case.
-        If CMB_MeshDataType.SelectedIndex = CMB_MeshDataType.AFTListGetIndex(0) Or CMB_MeshDataType.SelectedIndex = CMB_MeshDataType.AFTListGetIndex(1) Then
+        If CMB_MeshDataType.SelectedIndex = CMB_MeshDataType.RENVEVIAListGetIndex(0) Or CMB_MeshDataType.SelectedIndex = CMB_MeshDataType.RENVEVIAListGetIndex(1) Then
             LBL_D50.Enabled = True
             LBL_D85.Enabled = True
             LBL_MaxParticleDiameter.Enabled = True
@@ -334,7 +334,7 @@ Partial Friend Class CurveFit_Form
             EnableTextBox(TXT_D100, False, False, False)
 
             CMB_D50_Units.Enabled = True
-        ElseIf CMB_MeshDataType.SelectedIndex = CMB_MeshDataType.AFTListGetIndex(2) Then
+        ElseIf CMB_MeshDataType.SelectedIndex = CMB_MeshDataType.RENVEVIAListGetIndex(2) Then
             LBL_D50.Enabled = False
             LBL_D85.Enabled = False
             LBL_MaxParticleDiameter.Enabled = False

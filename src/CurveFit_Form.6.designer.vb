@@ -29,14 +29,14 @@ Partial Class CurveFit_Form
     Public WithEvents TXT_SolidBulkMod As System.Windows.Forms.TextBox
     Public WithEvents CMB_SolidBulkModUnits As SelteVel
     Public WithEvents LBL_SolidBulkMod As System.Windows.Forms.Label
-    Friend WithEvents TAB_Graph_5 As AFTTabPage
+    Friend WithEvents TAB_Graph_5 As RENVEVIATabPage
     Friend WithEvents PNL_Graph_5_Controls As System.Windows.Forms.Panel
     Friend WithEvents BTN_CustomGraph_5 As System.Windows.Forms.Button
     Friend WithEvents BTN_PrintGraph_5 As System.Windows.Forms.Button
     Friend WithEvents BTN_UpdateGraph_5 As System.Windows.Forms.Button
     Friend WithEvents TXT_MaxX_5 As System.Windows.Forms.TextBox
     Friend WithEvents LBL_MaxX_5 As System.Windows.Forms.Label
-    Public WithEvents GRA_Curve_5 As AFTGraph
+    Public WithEvents GRA_Curve_5 As RENVEVIAGraph
     Friend WithEvents OPT_PORUserSpec As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_PORHIStandard As System.Windows.Forms.RadioButton
     Friend WithEvents FRM_POR As System.Windows.Forms.GroupBox
@@ -54,7 +54,7 @@ Partial Class CurveFit_Form
     Friend WithEvents LBL_AORFullSpeed As System.Windows.Forms.Label
     Friend WithEvents LBL_AORHighFlow As System.Windows.Forms.Label
     Friend WithEvents LBL_SpecificSpeed As System.Windows.Forms.Label
-    Public WithEvents CMB_HIStandard As AFTComboBox
+    Public WithEvents CMB_HIStandard As RENVEVIAComboBox
     Friend WithEvents OPT_PORNone As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_AORUserSpec As System.Windows.Forms.RadioButton
 End Class

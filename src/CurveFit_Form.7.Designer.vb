@@ -10,9 +10,9 @@ Partial Class CurveFit_Form
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OPT_PORAPI610 As System.Windows.Forms.RadioButton
-    Friend WithEvents BTN_EditGrid As CodeBase.RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditDensityPressures As CodeBase.RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditEnthalpyPressures As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditGrid As CodeBase.AFTButtonSplit
+    Friend WithEvents BTN_EditDensityPressures As CodeBase.AFTButtonSplit
+    Friend WithEvents BTN_EditEnthalpyPressures As CodeBase.AFTButtonSplit
     Friend WithEvents PNL_CompressionRatioReference As System.Windows.Forms.Panel
     Public WithEvents CMB_RefInletTemperatureUnits As SelteVel
     Friend WithEvents OPT_ISOConditions As System.Windows.Forms.RadioButton

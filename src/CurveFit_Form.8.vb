@@ -204,20 +204,20 @@ Partial Friend Class CurveFit_Form
 					' Both unit systems use keys 1 to 4 for the same four bands, so selecting key
 					' 1 picks the lowest band either way.
 					If Units_Mod.IsEnglishDefaultUnits() Then
-						CMB_HIStandard.AFTListAdd("<=4500", 1)
-						CMB_HIStandard.AFTListAdd(">4500 and <=7000", 2)
-						CMB_HIStandard.AFTListAdd(">7000 and <=10000", 3)
-						CMB_HIStandard.AFTListAdd(">10000", 4)
+						CMB_HIStandard.RENVEVIAListAdd("<=4500", 1)
+						CMB_HIStandard.RENVEVIAListAdd(">4500 and <=7000", 2)
+						CMB_HIStandard.RENVEVIAListAdd(">7000 and <=10000", 3)
+						CMB_HIStandard.RENVEVIAListAdd(">10000", 4)
 					Else
 						LBL_SpecificSpeed.Text = "Specific Speed (Metric):"
-						CMB_HIStandard.AFTListAdd("<=90", 1)
-						CMB_HIStandard.AFTListAdd(">90 and <=140", 2)
-						CMB_HIStandard.AFTListAdd(">140 and <=200", 3)
-						CMB_HIStandard.AFTListAdd(">200", 4)
+						CMB_HIStandard.RENVEVIAListAdd("<=90", 1)
+						CMB_HIStandard.RENVEVIAListAdd(">90 and <=140", 2)
+						CMB_HIStandard.RENVEVIAListAdd(">140 and <=200", 3)
+						CMB_HIStandard.RENVEVIAListAdd(">200", 4)
 					End If
 					
 					CMB_HIStandard.BindEnd()
-					CMB_HIStandard.AFTListSetSelectedItem(1, True)
+					CMB_HIStandard.RENVEVIAListSetSelectedItem(1, True)
 					
 					OPT_PORHIStandard.Checked = True
 				End If

@@ -587,7 +587,7 @@ Partial Friend Class CurveFit_Form
                 If ColCurveFitConstants(2).ConstVal(I) <> 0 Then NewIndex = I
             Next
 
-            CMB_CurveOrder.AFTListSetSelectedItem(NewIndex, True)
+            CMB_CurveOrder.RENVEVIAListSetSelectedItem(NewIndex, True)
 
         End With
     End Sub

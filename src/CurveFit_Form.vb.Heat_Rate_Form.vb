@@ -308,7 +308,7 @@ Partial Friend Class CurveFit_Form
             'NOTE: IN HEXES ARRAY OPTION BASE IS 1 (FOR D-R CALCS). WE KEEP OUR 1-D
             'ARRAY AT BASE 0, SO WE NEED TO USE D-R I, BUT UC
             '0, THIS IS WHY WE DO NOT USE OPTION BASE 1 with D-R!
-            LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(.HeatRateCurveFitType)
+            LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(.HeatRateCurveFitType)
 
             ' Zero all five slots first, so slots past NumHeatRateCurveFitConsts read 0 and not
             ' values from an earlier fit.
@@ -405,16 +405,16 @@ Partial Friend Class CurveFit_Form
                 .HeatRateFlowType = FlowType
                 ' Turns the display unit text in header row 2 back into an internal unit, so row 2
                 ' must still hold text made by GetCustomDisplayUnit.
-                .HeatRateFlowUnits = GetAFTInternalUnit(FlowParameterUnitType(FlowType), CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, i)))
+                .HeatRateFlowUnits = GetRENVEVIAInternalUnit(FlowParameterUnitType(FlowType), CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, i)))
             End If
 
             'i+1 (y) variable
             i = 2
             If ColDataType(i) = colDataTypeEnum.colDataTypeHeatRate Then
-                .HeatRateCurveUnits = GetAFTInternalUnit(25, CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, i)))
+                .HeatRateCurveUnits = GetRENVEVIAInternalUnit(25, CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, i)))
                 .HeatRateCurveFitType = ColCurveFitConstants(i).CurveFitType
             ElseIf ColDataType(i) = colDataTypeEnum.colDataTypeOverallHeatTransferCoefficient Then
-                .HeatRateCurveUnits = GetAFTInternalUnit(17, CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, i)))
+                .HeatRateCurveUnits = GetRENVEVIAInternalUnit(17, CStr(GRD_Data.Cell(CellPropertySettings.flexcpText, 2, i)))
                 .HeatRateCurveFitType = ColCurveFitConstants(i).CurveFitType
             End If
 

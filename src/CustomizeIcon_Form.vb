@@ -264,11 +264,11 @@ Friend Class CustomizeIcon_Form
     End Sub
 
     Private Sub ToolStripButton44_Click(sender As Object, e As EventArgs)
-        IconIdx = ToolboxData(IconJctType).AFTDefaultIcon
+        IconIdx = ToolboxData(IconJctType).RENVEVIADefaultIcon
         If Me.Tag = "ShowColors" Then
-            IconColor = ToolboxData(IconJctType).AFTDefaultColor
+            IconColor = ToolboxData(IconJctType).RENVEVIADefaultColor
         End If
-        IconRotation = ToolboxData(IconJctType).AFTDefaultRotation
+        IconRotation = ToolboxData(IconJctType).RENVEVIADefaultRotation
         LoadIcons()
     End Sub
 
@@ -362,18 +362,18 @@ Friend Class CustomizeIcon_Form
         ' If the revert colour was not taken, or was the empty Color, the application default
         ' colour is used.
         If IconColor = Nothing Then
-            IconColor = ToolboxData(IconJctType).AFTDefaultColor
+            IconColor = ToolboxData(IconJctType).RENVEVIADefaultColor
         End If
         IconRotation = ToolboxData(IconJctType).RevertDefaultRotation
         LoadIcons()
     End Sub
 
     Private Sub tb_AppDefaults_Click(sender As Object, e As EventArgs) Handles tb_AppDefaults.Click
-        IconIdx = ToolboxData(IconJctType).AFTDefaultIcon
+        IconIdx = ToolboxData(IconJctType).RENVEVIADefaultIcon
         If Me.Tag = "ShowColors" Then
-            IconColor = ToolboxData(IconJctType).AFTDefaultColor
+            IconColor = ToolboxData(IconJctType).RENVEVIADefaultColor
         End If
-        IconRotation = ToolboxData(IconJctType).AFTDefaultRotation
+        IconRotation = ToolboxData(IconJctType).RENVEVIADefaultRotation
         LoadIcons()
     End Sub
 

@@ -519,16 +519,16 @@ Partial Friend Class DBCreate_Cost_Form
 		Call TransferTreeViewToListBox(TVW_Summary, LST_Summary, 4, False)
 
 		'UPGRADE_WARNING: Couldn't resolve default property of object LST_Summary.ListCount. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-		If LST_Summary.AFTList.Count = 0 Then Exit Sub
+		If LST_Summary.RENVEVIAList.Count = 0 Then Exit Sub
 
 		'add first row so that we don't have extra CR
 		'UPGRADE_WARNING: Couldn't resolve default property of object LST_Summary.List. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-		CopyString = LST_Summary.AFTList.Item(0).Name
+		CopyString = LST_Summary.RENVEVIAList.Item(0).Name
 
 		'UPGRADE_WARNING: Couldn't resolve default property of object LST_Summary.ListCount. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-		For i = 1 To LST_Summary.AFTList.Count - 1
+		For i = 1 To LST_Summary.RENVEVIAList.Count - 1
 			'UPGRADE_WARNING: Couldn't resolve default property of object LST_Summary.List. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-			CopyString = CopyString & vbCrLf & LST_Summary.AFTList.Item(i).Name
+			CopyString = CopyString & vbCrLf & LST_Summary.RENVEVIAList.Item(i).Name
 		Next i
 
         My.Computer.Clipboard.Clear()
@@ -578,9 +578,9 @@ Partial Friend Class DBCreate_Cost_Form
 
 		' WRITE DATA
 		'UPGRADE_WARNING: Couldn't resolve default property of object LST_Summary.ListCount. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-		For i = 0 To LST_Summary.AFTList.Count - 1
+		For i = 0 To LST_Summary.RENVEVIAList.Count - 1
 			'UPGRADE_WARNING: Couldn't resolve default property of object LST_Summary.List. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-			PrintLine(fid, LST_Summary.AFTList.Item(i).Name)
+			PrintLine(fid, LST_Summary.RENVEVIAList.Item(i).Name)
 		Next i
 
 		' CLOSE THE FILE

@@ -416,7 +416,7 @@ Partial Friend Class DBCreate_Cost_Form
 
         ' The form's monetary unit is switched to the sheet's units only after every row has been
         ' processed.
-        CMB_MonetaryUnit.AFTListSetSelectedItem(UnitsName, True)
+        CMB_MonetaryUnit.RENVEVIAListSetSelectedItem(UnitsName, True)
 
         ' Cleanup
 

@@ -25,14 +25,14 @@ Partial Friend Class DBCreate_Cost_Form
         If CostDBIcons.Images.Count = 0 Then
             'load
             CostDBIcons.Images.Add(My.Resources.MTL_MasterMaterial)
-            CostDBIcons.Images.Add(My.Resources.MTL_RENVEVIAMaterial)
+            CostDBIcons.Images.Add(My.Resources.MTL_AFTMaterial)
             CostDBIcons.Images.Add(My.Resources.MTL_ExternalMaterial)
             CostDBIcons.Images.Add(My.Resources.MTL_LocalMaterial)
-            CostDBIcons.Images.Add(My.Resources.MTL_RENVEVIASize)
+            CostDBIcons.Images.Add(My.Resources.MTL_AFTSize)
             CostDBIcons.Images.Add(My.Resources.MTL_ExternalSize)
             CostDBIcons.Images.Add(My.Resources.MTL_LocalSize)
 
-            CostDBIcons.Images.Add(My.Resources.MTL_RENVEVIAType)
+            CostDBIcons.Images.Add(My.Resources.MTL_AFTType)
             CostDBIcons.Images.Add(My.Resources.MTL_ExternalType)
             CostDBIcons.Images.Add(My.Resources.MTL_LocalType)
 

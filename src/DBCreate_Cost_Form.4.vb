@@ -221,7 +221,7 @@ ERROR_HANDLER:
 
             OK = CommonControls.Change_ComboBox_ListIndex(.CMB_Material, "Steel - ANSI", False, False, False)
             'if "Steel - ANSI" not in list because no standard pipe materials are present...
-            If OK = False And .CMB_Material.AFTList.Count > 0 Then
+            If OK = False And .CMB_Material.RENVEVIAList.Count > 0 Then
                 .CMB_Material.SelectedIndex = 0
             End If
 

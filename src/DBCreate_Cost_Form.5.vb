@@ -270,7 +270,7 @@ Partial Friend Class DBCreate_Cost_Form
                 With TempMaterials(m)
                     m_key = "m" & ToSTR(m)
                     Select Case ComponentData.GetMatDBSourceType(.MSTSourceDBIndex)
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                             ' Icons follow the source of each item: 1, 3 and 2 for materials; 4, 6
                             ' and 5 for sizes; 7, 9 and 8 for types (internal, local user, other).
                             NewNode = TVW_Materials.Nodes.Add(m_key, .Name, 1, 1)
@@ -284,7 +284,7 @@ Partial Friend Class DBCreate_Cost_Form
                         With .PipeSize(s)
                             s_key = "s" & ToSTR(s) & " " & m_key
                             Select Case ComponentData.GetMatDBSourceType(.MSTSourceDBIndex)
-                                Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                                Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                                     NewNode = CommonControls.AddNodeToTreeView(TVW_Materials, m_key, s_key, .Name, 4, Nothing)
                                 Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                                     NewNode = CommonControls.AddNodeToTreeView(TVW_Materials, m_key, s_key, .Name, 6, Nothing)
@@ -298,7 +298,7 @@ Partial Friend Class DBCreate_Cost_Form
                                     ' and each child can name its parent key.
                                     t_key = "t" & ToSTR(t) & " " & s_key
                                     Select Case ComponentData.GetMatDBSourceType(.MSTSourceDBIndex)
-                                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                                             NewNode = CommonControls.AddNodeToTreeView(TVW_Materials, s_key, t_key, .Name, 7, Nothing)
                                         Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                                             NewNode = CommonControls.AddNodeToTreeView(TVW_Materials, s_key, t_key, .Name, 9, Nothing)
@@ -318,7 +318,7 @@ Partial Friend Class DBCreate_Cost_Form
                 With TempMaterials(m)
                     m_key = "m" & ToSTR(m)
                     Select Case ComponentData.GetMatDBSourceType(.MSTSourceDBIndex)
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                             NewNode = TVW_Materials.Nodes.Add(m_key, .Name, 1, 1)
                             NewNode.Tag = m_key
                         Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
@@ -342,7 +342,7 @@ Partial Friend Class DBCreate_Cost_Form
                                         ' material 3 gives "t2 s1 m3".
                                         s_key = "t" & ToSTR(x) & " s" & ToSTR(s) & " " & m_key
                                         Select Case ComponentData.GetMatDBSourceType(.MSTSourceDBIndex)
-                                            Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                                            Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                                                 NewNode = CommonControls.AddNodeToTreeView(TVW_Materials, t_key, s_key, .Name, 4, Nothing)
                                             Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                                                 NewNode = CommonControls.AddNodeToTreeView(TVW_Materials, t_key, s_key, .Name, 6, Nothing)

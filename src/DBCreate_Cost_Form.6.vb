@@ -677,7 +677,7 @@ Partial Friend Class DBCreate_Cost_Form
 				.TextMatrix(0, c1) = CostDB.TableFormatText(TableFormat)
 				' Cost-format tables show the current monetary unit in the header, for example
 				' "Cost" on one line and "(unit)" below it.
-				If TableFormat = Optimization_Mod.tableUsageEnum.tableUsageCost Then .TextMatrix(0, c1) = .TextMatrix(0, c1) & vbCrLf & "(" & CMB_MonetaryUnit.AFTListSelectedNameDisplayText() & ")"
+				If TableFormat = Optimization_Mod.tableUsageEnum.tableUsageCost Then .TextMatrix(0, c1) = .TextMatrix(0, c1) & vbCrLf & "(" & CMB_MonetaryUnit.RENVEVIAListSelectedNameDisplayText() & ")"
 				
 				Select Case TableType
 					Case ROOT.scaletableEnum.scaletableSize

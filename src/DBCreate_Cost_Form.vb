@@ -90,15 +90,6 @@ Partial Friend Class DBCreate_Cost_Form
 
 	' vars to set from calling sub
 
-	''' <summary>
-	''' ReadOnly fixes only the outer array references, which can be assigned only here or in a
-	''' constructor. Individual elements, and the inner arrays of the jagged header arrays, can
-	''' still be replaced anywhere in the class. The inner arrays may also differ in length from one
-	''' another.
-	''' </summary>
-	Private ReadOnly MaterialCostHeaders()() As String
-	Private ReadOnly JunctionCostHeaders()() As String
-
 	' local constants
 	Private Const AllSizes As String = "all sizes"
 	Private Const AllTypes As String = "all types"

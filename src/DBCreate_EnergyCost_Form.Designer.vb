@@ -101,7 +101,7 @@
         Me.LBL_Goals = New System.Windows.Forms.Label
         Me.TAB_ScaleTables = New RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
-        Me.BTN_EditTableGrid = New RENVEVIAButtonSplit
+        Me.BTN_EditTableGrid = New AFTButtonSplit
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem
@@ -140,7 +140,7 @@
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(688, 447)
         Me.BTN_Help.Name = "BTN_Help"
@@ -156,7 +156,7 @@
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_Close.Image = My.Resources.Resources.aft16_close
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(688, 475)
         Me.BTN_Close.Name = "BTN_Close"
@@ -171,7 +171,7 @@
         Me.BTN_New.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_New.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_New.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_New.Image = My.Resources.Resources.renvevia16_Database_New1
+        Me.BTN_New.Image = My.Resources.Resources.aft16_Database_New1
         Me.BTN_New.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_New.Location = New System.Drawing.Point(339, 475)
         Me.BTN_New.Name = "BTN_New"
@@ -186,7 +186,7 @@
         Me.BTN_Open.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Open.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Open.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Open.Image = My.Resources.Resources.renvevia16_Database_Open
+        Me.BTN_Open.Image = My.Resources.Resources.aft16_Database_Open
         Me.BTN_Open.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Open.Location = New System.Drawing.Point(442, 447)
         Me.BTN_Open.Name = "BTN_Open"
@@ -217,7 +217,7 @@
         Me.BTN_OpenAny.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OpenAny.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OpenAny.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OpenAny.Image = My.Resources.Resources.renvevia16_Open
+        Me.BTN_OpenAny.Image = My.Resources.Resources.aft16_Open
         Me.BTN_OpenAny.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OpenAny.Location = New System.Drawing.Point(442, 475)
         Me.BTN_OpenAny.Name = "BTN_OpenAny"
@@ -647,7 +647,7 @@
         'BTN_EditTableGrid
         '
         Me.BTN_EditTableGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditTableGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditTableGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditTableGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditTableGrid.Location = New System.Drawing.Point(675, 45)
         Me.BTN_EditTableGrid.Name = "BTN_EditTableGrid"
@@ -666,14 +666,14 @@
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(291, 22)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(291, 22)
         Me.mClear.Text = "Clear All Data"
@@ -686,7 +686,7 @@
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(291, 22)
         Me.mCopy.Text = "C&opy to Clipboard"
@@ -896,7 +896,7 @@
     Friend WithEvents LVW_ScaleTables As System.Windows.Forms.ListView
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BTN_EditTableGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTableGrid As AFTButtonSplit
     Friend WithEvents PNL_NoDB As System.Windows.Forms.Panel
 #End Region
 End Class

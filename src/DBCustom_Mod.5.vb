@@ -199,8 +199,8 @@ ErrHandler:
 					Else
 						HeaderStr = HeaderStr & ToSTR(NumDups) & " items."
 					End If
-					.AFTListAdd(HeaderStr)
-					.AFTListAdd("")
+					.RENVEVIAListAdd(HeaderStr)
+					.RENVEVIAListAdd("")
 				End With
 				.ShowDataWithArray(0, 0, DupNames, NumDups, False, True)
 			End With
@@ -222,7 +222,7 @@ ErrHandler:
 		' LocalForm is late bound, so it must expose cFormJctObj, CMB_CustomList and
 		' cCMB_CustomList. An index above 0 means the name is still in the list.
 		If GetCustomCompIndex(LocalForm.cFormJctObj.CustomName) > 0 Then
-			LocalForm.CMB_CustomList.AFTListSetSelectedItem(LocalForm.cFormJctObj.CustomName)
+			LocalForm.CMB_CustomList.RENVEVIAListSetSelectedItem(LocalForm.cFormJctObj.CustomName)
 		Else
 			' "None" marks that no custom component is set, so it raises no warning.
 			If LocalForm.cFormJctObj.CustomName <> "None" Then

@@ -137,7 +137,7 @@ fferror:
     End Sub
 	
     ' loads given list with the custom junctions of the given type
-    Friend Sub LoadDBJctsIntoList(ByRef LocalList As AFTListBox, ByRef DBIndex As Integer, ByRef JctType As Integer, ByRef AddNoneToList As Boolean)
+    Friend Sub LoadDBJctsIntoList(ByRef LocalList As RENVEVIAListBox, ByRef DBIndex As Integer, ByRef JctType As Integer, ByRef AddNoneToList As Boolean)
 
         ' In EXE mode a failing line is skipped, so the list may come back partly filled.
         If EXE_Mode Then On Error Resume Next
@@ -151,7 +151,7 @@ fferror:
                     If .DBSourceNum = DBIndex Or DBIndex = 0 Then
                         ' The item value is the position in CustomJctObj, so a selection maps
                         ' straight back to the array.
-                        LocalList.AFTListAdd(.CustomName, i)
+                        LocalList.RENVEVIAListAdd(.CustomName, i)
                     End If
                 End If
             End With
@@ -160,8 +160,8 @@ fferror:
         LocalList.BindEnd()
 
         ' "None" carries -1 so that it cannot be taken for a real junction index.
-        If LocalList.AFTList.Count = 0 And AddNoneToList Then
-            LocalList.AFTListAdd("None", -1)
+        If LocalList.RENVEVIAList.Count = 0 And AddNoneToList Then
+            LocalList.RENVEVIAListAdd("None", -1)
         End If
         ' The list starts with nothing selected, even when "None" was added.
         LocalList.SelectedIndex = -1

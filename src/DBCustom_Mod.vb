@@ -265,7 +265,7 @@ EarlyExit:
 
 #Region " Sub LoadUserEngDBCombo "
 
-	Friend Sub LoadUserEngDBCombo(ByRef LocalCombo As AFTComboBox, ByRef ItemType As Integer, ByRef ForceLocalUser As Boolean)
+	Friend Sub LoadUserEngDBCombo(ByRef LocalCombo As RENVEVIAComboBox, ByRef ItemType As Integer, ByRef ForceLocalUser As Boolean)
 
 		Dim I As Integer
 
@@ -280,13 +280,13 @@ EarlyExit:
 						' connected for ItemType are listed, except that ForceLocalUser also
 						' admits the local user database.
 						If ItemType = 0 Then
-							.AFTListAdd(DatabaseObj(I).Description, I)
+							.RENVEVIAListAdd(DatabaseObj(I).Description, I)
 						Else
 							If DatabaseObj(I).IsDBFieldConnected(ItemType) Then
-								.AFTListAdd(DatabaseObj(I).Description, I)
+								.RENVEVIAListAdd(DatabaseObj(I).Description, I)
 							Else
 								If ForceLocalUser And DatabaseObj(I).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser Then
-									.AFTListAdd(DatabaseObj(I).Description, I)
+									.RENVEVIAListAdd(DatabaseObj(I).Description, I)
 								End If
 							End If
 						End If
@@ -302,7 +302,7 @@ EarlyExit:
 
 #Region " Sub LoadUserEnergyCostDBCombo "
 
-	Friend Sub LoadUserEnergyCostDBCombo(ByRef LocalCombo As AFTComboBox, ByRef ItemType As Integer, ByRef ForceLocalUser As Boolean)
+	Friend Sub LoadUserEnergyCostDBCombo(ByRef LocalCombo As RENVEVIAComboBox, ByRef ItemType As Integer, ByRef ForceLocalUser As Boolean)
 
 		Dim I As Integer
 
@@ -314,13 +314,13 @@ EarlyExit:
 				If DatabaseObj(I).DBCategory = DatabaseObject.dbcategoryEnum.dbcategoryEnergyCost Then
 					If DatabaseObj(I).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser Or DatabaseObj(I).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser Then
 						If ItemType = 0 Then
-							.AFTListAdd(DatabaseObj(I).Description, I)
+							.RENVEVIAListAdd(DatabaseObj(I).Description, I)
 						Else
 							If DatabaseObj(I).IsDBFieldConnected(ItemType) Then
-								.AFTListAdd(DatabaseObj(I).Description, I)
+								.RENVEVIAListAdd(DatabaseObj(I).Description, I)
 							Else
 								If ForceLocalUser And DatabaseObj(I).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser Then
-									.AFTListAdd(DatabaseObj(I).Description, I)
+									.RENVEVIAListAdd(DatabaseObj(I).Description, I)
 								End If
 							End If
 						End If
@@ -336,7 +336,7 @@ EarlyExit:
 
 #Region " Sub ListDBSectionItems Method "
 
-	Friend Sub ListDBSectionItems(ByRef TargetList As AFTCheckedListBox, ByRef SourceFileName As String, ByVal SourceFileNum As Integer, ByRef SectionType As Integer, ByRef ComponentType As Integer, ByRef NumberOfItems As Integer, ByRef FillDataLine() As String, ByRef DataLineName() As String, ByRef ListErrFlag As Integer, Optional ByRef LoadList As Boolean = True)
+	Friend Sub ListDBSectionItems(ByRef TargetList As RENVEVIACheckedListBox, ByRef SourceFileName As String, ByVal SourceFileNum As Integer, ByRef SectionType As Integer, ByRef ComponentType As Integer, ByRef NumberOfItems As Integer, ByRef FillDataLine() As String, ByRef DataLineName() As String, ByRef ListErrFlag As Integer, Optional ByRef LoadList As Boolean = True)
 
 		Dim Count As Integer
 		Dim Add1 As Integer
@@ -409,14 +409,14 @@ EarlyExit:
 						FittingLossItem.ParseData(FillDataLine(Count), ParserPos)
 						DataLineName(Count) = FittingLossItem.GetDisplayName(1, False)
 				End Select
-				If LoadList Then TargetList.AFTListAdd(DataLineName(Count), Count)
+				If LoadList Then TargetList.RENVEVIAListAdd(DataLineName(Count), Count)
 			Next Count
 			'close the target file
 			If SourceFileNum = 0 Then FileClose(TargetFileNum)
 			FittingLossItem = Nothing
 			' When LoadList is True, this equals the number of records actually read, which is
 			' fewer than the header count after an early stop.
-			NumberOfItems = TargetList.AFTList.Count
+			NumberOfItems = TargetList.RENVEVIAList.Count
 			ListErrFlag = 0
 		Else
 			GoTo Begin_Error

@@ -152,7 +152,7 @@ Partial Class DBEdit_FittingLoss_Form
         Me.BTN_New.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_New.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_New.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_New.Image = My.Resources.Resources.renvevia16_Database_New1
+        Me.BTN_New.Image = My.Resources.Resources.aft16_Database_New1
         Me.BTN_New.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_New.Location = New System.Drawing.Point(462, 508)
         Me.BTN_New.Name = "BTN_New"
@@ -323,7 +323,7 @@ Partial Class DBEdit_FittingLoss_Form
         Me.BTN_Delete.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Delete.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Delete.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Delete.Image = My.Resources.Resources.renvevia16_Delete
+        Me.BTN_Delete.Image = My.Resources.Resources.aft16_Delete
         Me.BTN_Delete.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Delete.Location = New System.Drawing.Point(296, 442)
         Me.BTN_Delete.Name = "BTN_Delete"
@@ -338,7 +338,7 @@ Partial Class DBEdit_FittingLoss_Form
         Me.BTN_CancelEdit.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_CancelEdit.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_CancelEdit.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_CancelEdit.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_CancelEdit.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_CancelEdit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_CancelEdit.Location = New System.Drawing.Point(202, 442)
         Me.BTN_CancelEdit.Name = "BTN_CancelEdit"
@@ -353,7 +353,7 @@ Partial Class DBEdit_FittingLoss_Form
         Me.BTN_Accept.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Accept.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Accept.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Accept.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_Accept.Image = My.Resources.Resources.aft16_check
         Me.BTN_Accept.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Accept.Location = New System.Drawing.Point(108, 442)
         Me.BTN_Accept.Name = "BTN_Accept"
@@ -368,7 +368,7 @@ Partial Class DBEdit_FittingLoss_Form
         Me.BTN_Edit.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Edit.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Edit.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Edit.Image = My.Resources.Resources.renvevia16_database_edit2
+        Me.BTN_Edit.Image = My.Resources.Resources.aft16_database_edit2
         Me.BTN_Edit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Edit.Location = New System.Drawing.Point(14, 442)
         Me.BTN_Edit.Name = "BTN_Edit"
@@ -658,7 +658,7 @@ Partial Class DBEdit_FittingLoss_Form
         'BTN_Import
         '
         Me.BTN_Import.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_Import.Image = My.Resources.Resources.renvevia16_load
+        Me.BTN_Import.Image = My.Resources.Resources.aft16_load
         Me.BTN_Import.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Import.Location = New System.Drawing.Point(368, 508)
         Me.BTN_Import.Name = "BTN_Import"

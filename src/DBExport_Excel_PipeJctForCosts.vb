@@ -232,7 +232,7 @@ Friend Class DBExport_PipeJctForCosts_Form
 
         objExcel.Quit()
 
-        MsgBox("Cost data has been exported to '" + FilePath + "'", MsgBoxStyle.Information, RENVEVIAAppName)
+        MsgBox("Cost data has been exported to '" + FilePath + "'", MsgBoxStyle.Information, AFTAppName)
         ReturnValue = True
         Return ReturnValue
 

@@ -35,7 +35,7 @@ Partial Class DBExport_PipeJctForCosts_Form
         '
         Me.BTN_Export.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BTN_Export.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_Export.Image = My.Resources.Resources.renvevia16_Export_Excel
+        Me.BTN_Export.Image = My.Resources.Resources.aft16_Export_Excel
         Me.BTN_Export.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Export.Location = New System.Drawing.Point(357, 8)
         Me.BTN_Export.Name = "BTN_Export"
@@ -49,7 +49,7 @@ Partial Class DBExport_PipeJctForCosts_Form
         Me.BTN_Cancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.ButtonFace
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(438, 8)
         Me.BTN_Cancel.Name = "BTN_Cancel"

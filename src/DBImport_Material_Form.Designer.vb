@@ -91,7 +91,7 @@ Partial Class DBImport_Material_Form
 		Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+		Me.BTN_Close.Image = My.Resources.Resources.aft16_close
 		Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Close.Location = New System.Drawing.Point(184, 419)
 		Me.BTN_Close.Name = "BTN_Close"
@@ -103,7 +103,7 @@ Partial Class DBImport_Material_Form
 		Me.BTN_Import.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Import.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Import.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Import.Image = My.Resources.Resources.renvevia16_load2
+		Me.BTN_Import.Image = My.Resources.Resources.aft16_load2
 		Me.BTN_Import.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Import.Location = New System.Drawing.Point(73, 419)
 		Me.BTN_Import.Name = "BTN_Import"

@@ -138,7 +138,7 @@ Friend Class DBImport_Material_Form
 				If NonpipeGeometry <> "" Then
 					OK = False
 					File_Message.Append("A negative or zero ").Append(NonpipeGeometry).Append(" was detected in your input file on line ").Append(ToSTR(Friction_File_Index)).Append(".")
-					File_Message.Append(" This entry will be discarded. Do you want ").Append(RENVEVIAAppName).Append(" to continue reading the file?")
+					File_Message.Append(" This entry will be discarded. Do you want ").Append(AFTAppName).Append(" to continue reading the file?")
                     Error_String17 = File_Message.ToString
 					DialogResult = ShowMessage(Error_String17, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me)
 					File_Message.Clear()
@@ -169,7 +169,7 @@ Friend Class DBImport_Material_Form
 				
 				If NonpipeGeometry <> "" Then
 					OK = False
-					File_Message.Append("A negative or zero ").Append(NonpipeGeometry).Append(" was detected in your input file on line ").Append(ToSTR(Friction_File_Index)).Append(". This entry will be discarded. Do you want ").Append(RENVEVIAAppName).Append(" to continue reading the file?")
+					File_Message.Append("A negative or zero ").Append(NonpipeGeometry).Append(" was detected in your input file on line ").Append(ToSTR(Friction_File_Index)).Append(". This entry will be discarded. Do you want ").Append(AFTAppName).Append(" to continue reading the file?")
                     Error_String17 = File_Message.ToString
 					DialogResult = ShowMessage(Error_String17, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me)
 					File_Message.Clear()
@@ -181,7 +181,7 @@ Friend Class DBImport_Material_Form
             If OK And (CSingle(Field(6), False, False) <= 0.0! And Field(6) <> Diameter_String) And CMB_Geometry.RENVEVIAListSelectedValue <> 0 Then
                 NonpipeGeometry = "wall thickness"
                 OK = False
-                File_Message.Append("A negative or zero ").Append(NonpipeGeometry).Append(" was detected in your input file on line ").Append(ToSTR(Friction_File_Index)).Append(". This entry will be discarded. Do you want ").Append(RENVEVIAAppName).Append(" to continue reading the file?")
+                File_Message.Append("A negative or zero ").Append(NonpipeGeometry).Append(" was detected in your input file on line ").Append(ToSTR(Friction_File_Index)).Append(". This entry will be discarded. Do you want ").Append(AFTAppName).Append(" to continue reading the file?")
                 Error_String17 = File_Message.ToString
                 DialogResult = ShowMessage(Error_String17, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me)
                 File_Message.Clear()

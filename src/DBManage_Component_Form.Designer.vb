@@ -21,7 +21,7 @@ Partial Class DBManage_Component_Form
     Public WithEvents BTN_ExpandTree As System.Windows.Forms.Button
     Public WithEvents BTN_CollapseTree As System.Windows.Forms.Button
     Public WithEvents BTN_ExpandNode As System.Windows.Forms.Button
-    Public WithEvents CMB_DataBase As AFTComboBox
+    Public WithEvents CMB_DataBase As RENVEVIAComboBox
     Public WithEvents BTN_EditData As System.Windows.Forms.Button
     Public WithEvents BTN_ChangeName As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteSelected As System.Windows.Forms.Button
@@ -48,7 +48,7 @@ Partial Class DBManage_Component_Form
         Me.IMG_Junction = New System.Windows.Forms.PictureBox()
         Me.LBL_Components = New System.Windows.Forms.Label()
         Me.TVW_JunctionTypes = New System.Windows.Forms.TreeView()
-        Me.CMB_DataBase = New CodeBase.AFTComboBox()
+        Me.CMB_DataBase = New CodeBase.RENVEVIAComboBox()
         Me.RightClickMenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.M_CopyFilePath = New System.Windows.Forms.ToolStripMenuItem()
         CType(Me.IMG_Junction, System.ComponentModel.ISupportInitialize).BeginInit()

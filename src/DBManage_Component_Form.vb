@@ -413,7 +413,7 @@ Partial Class DBManage_Component_Form
 		LoadFlag = False
 		' The tree and the filename label are loaded by the CMB_DataBase selection handler, not
 		' here.
-		CMB_DataBase.SelectedItem = CMB_DataBase.AFTList(0)
+		CMB_DataBase.SelectedItem = CMB_DataBase.RENVEVIAList(0)
 		' Load the Junction tree view control
 		Cursor.Current = System.Windows.Forms.Cursors.Default
 		
@@ -481,7 +481,7 @@ Partial Class DBManage_Component_Form
 	
 	Friend Sub EditJunction(ByVal LibrarySourceDesc As String, ByVal JunctionName As String)
 		'Finds junction and highlights it
-		CMB_DataBase.AFTListSetSelectedItem(LibrarySourceDesc, True)
+		CMB_DataBase.RENVEVIAListSetSelectedItem(LibrarySourceDesc, True)
         ' Selecting the library rebuilds the tree before it is searched.
         Dim Node As System.Windows.Forms.TreeNode
 

@@ -19,8 +19,8 @@ Partial Class DBManage_Fluid_Form
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents CHK_Include As System.Windows.Forms.CheckBox
-	Public WithEvents LST_Properties As AFT.AFTListBox
-	Public WithEvents CMB_GraphPropertyTypes As AFT.AFTComboBox
+	Public WithEvents LST_Properties As RENVEVIAListBox
+	Public WithEvents CMB_GraphPropertyTypes As RENVEVIAComboBox
 	Public WithEvents BTN_Graph As System.Windows.Forms.Button
 	Public WithEvents FRA_Graph As System.Windows.Forms.GroupBox
 	Public WithEvents BTN_Close As System.Windows.Forms.Button
@@ -29,7 +29,7 @@ Partial Class DBManage_Fluid_Form
 	Public WithEvents BTN_AddFluid As System.Windows.Forms.Button
 	Public WithEvents BTN_DeleteFluid As System.Windows.Forms.Button
 	Public WithEvents BTN_ChangeFluidConstants As System.Windows.Forms.Button
-	Public WithEvents LST_Fluid As AFT.AFTListBox
+	Public WithEvents LST_Fluid As RENVEVIAListBox
 	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 	Public WithEvents LBL_Properties As System.Windows.Forms.Label
 	Public WithEvents LBL_Fluid As System.Windows.Forms.Label
@@ -53,9 +53,9 @@ Partial Class DBManage_Fluid_Form
 		Me.LBL_Properties = New System.Windows.Forms.Label()
 		Me.LBL_Fluid = New System.Windows.Forms.Label()
 		Me.Panel1 = New System.Windows.Forms.Panel()
-		Me.CMB_GraphPropertyTypes = New AFT.AFTComboBox()
-		Me.LST_Properties = New AFT.AFTListBox()
-		Me.LST_Fluid = New AFT.AFTListBox()
+		Me.CMB_GraphPropertyTypes = New RENVEVIAComboBox()
+		Me.LST_Properties = New RENVEVIAListBox()
+		Me.LST_Fluid = New RENVEVIAListBox()
 		Me.FRA_Graph.SuspendLayout()
 		Me.SuspendLayout()
 		'

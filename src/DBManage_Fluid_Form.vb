@@ -120,7 +120,7 @@ Partial Friend Class DBManage_Fluid_Form
             AddCustomFluid(CurrentFluidObj)
             ' The item value is the CustomFluidObj index, the same key Load_User_Fluids stores.
             ' NumCustomFluids is read after AddCustomFluid has run.
-            LST_Fluid.AFTListAdd(CurrentFluidObj.FluidName, NumCustomFluids)
+            LST_Fluid.RENVEVIAListAdd(CurrentFluidObj.FluidName, NumCustomFluids)
             ' LST_Fluid is sorted, so the new item is found by name. Resetting to -1 first makes
             ' the next assignment raise SelectedIndexChanged even if the index is unchanged, which
             ' reloads CurrentFluidObj and the properties list.
@@ -363,7 +363,7 @@ Partial Friend Class DBManage_Fluid_Form
         End If
 
         'Setup the graph
-        GraphPropertyIndex = CMB_GraphPropertyTypes.AFTListSelectedValue
+        GraphPropertyIndex = CMB_GraphPropertyTypes.RENVEVIAListSelectedValue
         With FORMQuickGraph
             .LBL_Text_0.Text = CurrentFluidObj.FluidName
             .GRA_Curve.SetDefaultStyle(True, Nothing, Nothing)
@@ -961,19 +961,19 @@ Partial Friend Class DBManage_Fluid_Form
                     ' compares greater, with a culture-aware comparison. PropertyInList stops a
                     ' second insert on later passes. The loop bound is taken once, so the item
                     ' pushed past the end by an insert is not revisited.
-                    For PropertyInListCheck As Integer = 0 To .AFTList.Count - 1
-                        If .AFTList(PropertyInListCheck).ToString().CompareTo(GetFluidPropertyText(PropertyTypeEnumIndex, False)) > 0 And Not PropertyInList Then
-                            .AFTListInsert(PropertyInListCheck, GetFluidPropertyText(PropertyTypeEnumIndex, False), PropertyTypeEnumIndex)
+                    For PropertyInListCheck As Integer = 0 To .RENVEVIAList.Count - 1
+                        If .RENVEVIAList(PropertyInListCheck).ToString().CompareTo(GetFluidPropertyText(PropertyTypeEnumIndex, False)) > 0 And Not PropertyInList Then
+                            .RENVEVIAListInsert(PropertyInListCheck, GetFluidPropertyText(PropertyTypeEnumIndex, False), PropertyTypeEnumIndex)
                             PropertyInList = True
                         End If
                     Next PropertyInListCheck
-                    If Not PropertyInList Then .AFTListAdd(GetFluidPropertyText(PropertyTypeEnumIndex, False), PropertyTypeEnumIndex)
+                    If Not PropertyInList Then .RENVEVIAListAdd(GetFluidPropertyText(PropertyTypeEnumIndex, False), PropertyTypeEnumIndex)
                 End If
             Next PropertyTypeEnumIndex
             .BindEnd()
             ' The first item is selected, then the previously chosen text is reselected if it is
             ' still present. If it is gone, the selection stays at 0.
-            If .AFTList.Count > 0 Then
+            If .RENVEVIAList.Count > 0 Then
                 .SelectedIndex = 0
                 If Not String.IsNullOrEmpty(OldPropertyText) Then
                     Dim PropertyFound As Boolean = Change_ComboBox_ListIndex(CMB_GraphPropertyTypes, OldPropertyText, False, False, False)
@@ -1026,7 +1026,7 @@ Partial Friend Class DBManage_Fluid_Form
 
         'Load in data from databases
         Call Load_User_Fluids()
-        InitialTabStop = SetTabStopsInAFTListBox(LST_Fluid, New Integer() {80})
+        InitialTabStop = SetTabStopsInRENVEVIAListBox(LST_Fluid, New Integer() {80})
 
         'Show the graph form
         ShowFormInControl(Panel1, FORMQuickGraph, DockStyle.Fill)
@@ -1062,7 +1062,7 @@ Partial Friend Class DBManage_Fluid_Form
             If ((DatabaseObj.Item(CustomFluidObj.Item(Count).DBSourceNum).DBSourceType <> 1) Or DefaultSkip) Then
                 'Must test against False to make sure default data is read
                 'Not just a Zero value
-                LST_Fluid.AFTListAdd(CustomFluidObj.Item(Count).FluidName, Count)
+                LST_Fluid.RENVEVIAListAdd(CustomFluidObj.Item(Count).FluidName, Count)
             End If
         Next Count
         LST_Fluid.BindEnd()
@@ -1120,33 +1120,33 @@ Partial Friend Class DBManage_Fluid_Form
                 Case FluidIndVarEnum.fluidIndVarTemperature
                     TempString = FluidIndVarText(FluidIndVarEnum.fluidIndVarTemperature, True, 0) & " (" & .TemperatureUnits & ")"
                     'using temperature values in selected units
-                    LST_Properties.AFTListAdd("Max Temperature= " & ToSTR(.MaxTemp) & " (" & .TemperatureUnits & ")", -1)
-                    LST_Properties.AFTListAdd("Min Temperature= " & ToSTR(.MinTemp) & " (" & .TemperatureUnits & ")", -1)
-                    LST_Properties.AFTListAdd(" ", -1)
-                    LST_Properties.AFTListAdd("Molecular Weight= " & ToSTR(.MolecularWeight) & " amu", -1)
-                    If .Z > 0.0 Then LST_Properties.AFTListAdd("Compressibility Factor (Z)= " & ToSTR(.Z), -1)
-                    If (UnitsExist(.TcUnits)) Then LST_Properties.AFTListAdd("Critical Temperature (Tc)= " & ToSTR(.TC) & " " & .TcUnits, -1)
-                    If (UnitsExist(.PcUnits)) Then LST_Properties.AFTListAdd("Critical Pressure (Pc)= " & ToSTR(.PC) & " " & .PcUnits, -1)
-                    If Not .AcentricFactor = 0.0 Then LST_Properties.AFTListAdd("Acentric Factor (omega)= " & ToSTR(.AcentricFactor), -1)
+                    LST_Properties.RENVEVIAListAdd("Max Temperature= " & ToSTR(.MaxTemp) & " (" & .TemperatureUnits & ")", -1)
+                    LST_Properties.RENVEVIAListAdd("Min Temperature= " & ToSTR(.MinTemp) & " (" & .TemperatureUnits & ")", -1)
+                    LST_Properties.RENVEVIAListAdd(" ", -1)
+                    LST_Properties.RENVEVIAListAdd("Molecular Weight= " & ToSTR(.MolecularWeight) & " amu", -1)
+                    If .Z > 0.0 Then LST_Properties.RENVEVIAListAdd("Compressibility Factor (Z)= " & ToSTR(.Z), -1)
+                    If (UnitsExist(.TcUnits)) Then LST_Properties.RENVEVIAListAdd("Critical Temperature (Tc)= " & ToSTR(.TC) & " " & .TcUnits, -1)
+                    If (UnitsExist(.PcUnits)) Then LST_Properties.RENVEVIAListAdd("Critical Pressure (Pc)= " & ToSTR(.PC) & " " & .PcUnits, -1)
+                    If Not .AcentricFactor = 0.0 Then LST_Properties.RENVEVIAListAdd("Acentric Factor (omega)= " & ToSTR(.AcentricFactor), -1)
                 End Select
 
-                LST_Properties.AFTListAdd(" ", -1)
-                LST_Properties.AFTListAdd("================================", -1)
-                LST_Properties.AFTListAdd("Dynamic Viscosity:", -1)
+                LST_Properties.RENVEVIAListAdd(" ", -1)
+                LST_Properties.RENVEVIAListAdd("================================", -1)
+                LST_Properties.RENVEVIAListAdd("Dynamic Viscosity:", -1)
                 Select Case .ViscosityCurveFitType
                 Case FluidCurveType.interpolatedDataType
                     If .RawDataSet.NumDataPoints = 0 Then
-                        LST_Properties.AFTListAdd("Not defined", -1)
+                        LST_Properties.RENVEVIAListAdd("Not defined", -1)
                     Else
                         column = .InterpolatedColumn(1)
                         DataString = .RawDataSet.DataList(column, True, sepTypeEnum.sepTypeTab, True, False, False)
                         If Not DataString Is Nothing Then
-                            LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
-                            LST_Properties.AFTListAdd("Mu (" & .ViscosityUnits & ") vs. " & TempString, -1)
-                            LST_Properties.AFTListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
+                            LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
+                            LST_Properties.RENVEVIAListAdd("Mu (" & .ViscosityUnits & ") vs. " & TempString, -1)
+                            LST_Properties.RENVEVIAListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
                             AddStringArrayToListBox(LST_Properties, DataString, True)
                         Else
-                            LST_Properties.AFTListAdd("Not defined", -1)
+                            LST_Properties.RENVEVIAListAdd("Not defined", -1)
                         End If
                     End If
                 Case FluidCurveType.polynomialDataType
@@ -1160,16 +1160,16 @@ Partial Friend Class DBManage_Fluid_Form
                         End If
                     Next
                     If Not PolynomialDefined Then
-                        LST_Properties.AFTListAdd("Not defined", -1)
+                        LST_Properties.RENVEVIAListAdd("Not defined", -1)
                     Else
-                        LST_Properties.AFTListAdd("Polynomial", -1)
-                        LST_Properties.AFTListAdd("Mu (" & .ViscosityUnits & ") vs. " & TempString, -1)
-                        LST_Properties.AFTListAdd("Mu(" & PropertyConstantsText & ") = a + b" & PropertyConstantsText & " + c" & PropertyConstantsText & "^2 + d" & PropertyConstantsText & "^3 + e" & PropertyConstantsText & "^4", -1)
+                        LST_Properties.RENVEVIAListAdd("Polynomial", -1)
+                        LST_Properties.RENVEVIAListAdd("Mu (" & .ViscosityUnits & ") vs. " & TempString, -1)
+                        LST_Properties.RENVEVIAListAdd("Mu(" & PropertyConstantsText & ") = a + b" & PropertyConstantsText & " + c" & PropertyConstantsText & "^2 + d" & PropertyConstantsText & "^3 + e" & PropertyConstantsText & "^4", -1)
                         For index = 0 To CurrentFluidObj.NumViscosityCurveFitConstants - 1
                             ' Constant labels count up from "a": index 0 is "a" and index 2 is
                             ' "c". The tab character lines the values up under the list's tab
                             ' stops.
-                            LST_Properties.AFTListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.ViscosityConstant(index)), -1)
+                            LST_Properties.RENVEVIAListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.ViscosityConstant(index)), -1)
                         Next index
                     End If
                 End Select
@@ -1178,98 +1178,98 @@ Partial Friend Class DBManage_Fluid_Form
                 ' pressure are listed only for temperature or concentration independent variables.
                 Select Case CurrentFluidObj.IndependentVariableType
                 Case FluidIndVarEnum.fluidIndVarTemperature, FluidIndVarEnum.fluidIndVarConCPerC
-                    LST_Properties.AFTListAdd(" ", -1)
-                    LST_Properties.AFTListAdd("================================", -1)
-                    LST_Properties.AFTListAdd("Thermal Conductivity:", -1)
+                    LST_Properties.RENVEVIAListAdd(" ", -1)
+                    LST_Properties.RENVEVIAListAdd("================================", -1)
+                    LST_Properties.RENVEVIAListAdd("Thermal Conductivity:", -1)
                     Select Case CurrentFluidObj.ThermalConductivityCurveFitType
                     Case FluidCurveType.interpolatedDataType
                         If .RawDataSet.NumDataPoints = 0 Then
-                            LST_Properties.AFTListAdd("Not defined", -1)
+                            LST_Properties.RENVEVIAListAdd("Not defined", -1)
                         Else
                             column = .InterpolatedColumn(FluidPropertyCalcTypeEnum.fluidPropertyConductivity)
                             DataString = .RawDataSet.DataList(column, True, sepTypeEnum.sepTypeTab, True, False, False)
                             If Not DataString Is Nothing Then
-                                LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
-                                LST_Properties.AFTListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & TempString, -1)
-                                LST_Properties.AFTListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
+                                LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
+                                LST_Properties.RENVEVIAListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & TempString, -1)
+                                LST_Properties.RENVEVIAListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
                                 AddStringArrayToListBox(LST_Properties, DataString, True)
                             Else
-                                LST_Properties.AFTListAdd("Not defined", -1)
+                                LST_Properties.RENVEVIAListAdd("Not defined", -1)
                             End If
                         End If
                     Case FluidCurveType.polynomialDataType
                         ' AllTextConstantsZero checks the fixed indexes 0 to 4, while the display
                         ' loop below runs to NumThermalConductivityCurveFitConstants.
                         If AllTextConstantsZero(GlobalDeclarations.fluidPropertyTypeEnum.fluidPropertyConductivity, 0, 4) Then
-                            LST_Properties.AFTListAdd("No data", -1)
+                            LST_Properties.RENVEVIAListAdd("No data", -1)
                         Else
-                            LST_Properties.AFTListAdd("Polynomial", -1)
-                            LST_Properties.AFTListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & TempString, -1)
-                            LST_Properties.AFTListAdd("kt(" & PropertyConstantsText & ") = a + b" & PropertyConstantsText & " + c" & PropertyConstantsText & "^2 + d" & PropertyConstantsText & "^3 + e" & PropertyConstantsText & "^4", -1)
+                            LST_Properties.RENVEVIAListAdd("Polynomial", -1)
+                            LST_Properties.RENVEVIAListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & TempString, -1)
+                            LST_Properties.RENVEVIAListAdd("kt(" & PropertyConstantsText & ") = a + b" & PropertyConstantsText & " + c" & PropertyConstantsText & "^2 + d" & PropertyConstantsText & "^3 + e" & PropertyConstantsText & "^4", -1)
                             For index = 0 To CurrentFluidObj.NumThermalConductivityCurveFitConstants - 1
-                                LST_Properties.AFTListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.ThermalConductivityConstant(index)), -1)
+                                LST_Properties.RENVEVIAListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.ThermalConductivityConstant(index)), -1)
                             Next index
                         End If
                     End Select
 
-                    LST_Properties.AFTListAdd(" ", -1)
-                    LST_Properties.AFTListAdd("================================", -1)
-                    LST_Properties.AFTListAdd("Specific Heat:", -1)
+                    LST_Properties.RENVEVIAListAdd(" ", -1)
+                    LST_Properties.RENVEVIAListAdd("================================", -1)
+                    LST_Properties.RENVEVIAListAdd("Specific Heat:", -1)
                     Select Case CurrentFluidObj.SpecificHeatCurveFitType
                     Case FluidCurveType.interpolatedDataType
                         If .RawDataSet.NumDataPoints = 0 Then
-                            LST_Properties.AFTListAdd("Not defined", -1)
+                            LST_Properties.RENVEVIAListAdd("Not defined", -1)
                         Else
                             column = .InterpolatedColumn(Fluid_Mod.FluidPropertyCalcTypeEnum.fluidPropertySpecificHeat)
                             DataString = .RawDataSet.DataList(column, True, sepTypeEnum.sepTypeTab, True, False, False)
                             If Not DataString Is Nothing Then
-                                LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
-                                LST_Properties.AFTListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & TempString, -1)
-                                LST_Properties.AFTListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
+                                LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
+                                LST_Properties.RENVEVIAListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & TempString, -1)
+                                LST_Properties.RENVEVIAListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
                                 AddStringArrayToListBox(LST_Properties, DataString, True)
                             Else
-                                LST_Properties.AFTListAdd("Not defined", -1)
+                                LST_Properties.RENVEVIAListAdd("Not defined", -1)
                             End If
                         End If
                     Case FluidCurveType.polynomialDataType
                         If AllTextConstantsZero(GlobalDeclarations.fluidPropertyTypeEnum.fluidPropertySpecificHeat, 0, 4) Then
-                            LST_Properties.AFTListAdd("No data", -1)
+                            LST_Properties.RENVEVIAListAdd("No data", -1)
                         Else
-                            LST_Properties.AFTListAdd("Polynomial", -1)
-                            LST_Properties.AFTListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & TempString, -1)
-                            LST_Properties.AFTListAdd("Cp(" & PropertyConstantsText & ") = a + b" & PropertyConstantsText & " + c" & PropertyConstantsText & "^2 + d" & PropertyConstantsText & "^3 + e" & PropertyConstantsText & "^4", -1)
+                            LST_Properties.RENVEVIAListAdd("Polynomial", -1)
+                            LST_Properties.RENVEVIAListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & TempString, -1)
+                            LST_Properties.RENVEVIAListAdd("Cp(" & PropertyConstantsText & ") = a + b" & PropertyConstantsText & " + c" & PropertyConstantsText & "^2 + d" & PropertyConstantsText & "^3 + e" & PropertyConstantsText & "^4", -1)
                             For index = 0 To CurrentFluidObj.NumSpecificHeatCurveFitConstants - 1
-                                LST_Properties.AFTListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.SpecificHeatConstant(index)), -1)
+                                LST_Properties.RENVEVIAListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.SpecificHeatConstant(index)), -1)
                             Next index
                         End If
                     End Select
 
                     'write Enthalpy
-                    LST_Properties.AFTListAdd(" ", -1)
-                    LST_Properties.AFTListAdd("================================", -1)
-                    LST_Properties.AFTListAdd("Enthalpy:", -1)
+                    LST_Properties.RENVEVIAListAdd(" ", -1)
+                    LST_Properties.RENVEVIAListAdd("================================", -1)
+                    LST_Properties.RENVEVIAListAdd("Enthalpy:", -1)
                     If .RefEnthalpy > -1.0E+30 Then
-                        LST_Properties.AFTListAdd("Reference Enthalpy " & ToSTR(.RefEnthalpy) & " " & .RefEnthalpyUnits, -1)
-                        LST_Properties.AFTListAdd("at Reference Temperature " & ToSTR(.RefTemp) & " " & .TemperatureUnits, -1)
+                        LST_Properties.RENVEVIAListAdd("Reference Enthalpy " & ToSTR(.RefEnthalpy) & " " & .RefEnthalpyUnits, -1)
+                        LST_Properties.RENVEVIAListAdd("at Reference Temperature " & ToSTR(.RefTemp) & " " & .TemperatureUnits, -1)
                     End If
-                    LST_Properties.AFTListAdd(" ", -1)
-                    LST_Properties.AFTListAdd("h (" & .EnthalpyUnits & ") vs. Temperature (" & .TemperatureUnits & ")", -1)
+                    LST_Properties.RENVEVIAListAdd(" ", -1)
+                    LST_Properties.RENVEVIAListAdd("h (" & .EnthalpyUnits & ") vs. Temperature (" & .TemperatureUnits & ")", -1)
                     Select Case CurrentFluidObj.EnthalpyCurveFitType
                     Case FluidCurveType.polynomialDataType
                         ' Each pressure curve has its own row of constants: index picks the curve
                         ' and column picks the coefficient.
-                        LST_Properties.AFTListAdd("h(P,T) = a + bT + cT^2 + dT^3 + eT^4", -1)
+                        LST_Properties.RENVEVIAListAdd("h(P,T) = a + bT + cT^2 + dT^3 + eT^4", -1)
                         For index = 0 To CurrentFluidObj.NumPressure_EnthalpyCurves - 1
-                            LST_Properties.AFTListAdd("at P= " & ToSTR(.EnthalpyTablePressurePoint(index)) & " " & .Pressure_EnthalpyUnits, -1)
+                            LST_Properties.RENVEVIAListAdd("at P= " & ToSTR(.EnthalpyTablePressurePoint(index)) & " " & .Pressure_EnthalpyUnits, -1)
                             For column = 0 To CurrentFluidObj.NumEnthalpyCurveFitConstants - 1
-                                LST_Properties.AFTListAdd(Convert.ToChar(CInt(Asc("a") + column)) & "= " & ChrW(9) & ToSTR(.EnthalpyConstant(index, column)), -1)
+                                LST_Properties.RENVEVIAListAdd(Convert.ToChar(CInt(Asc("a") + column)) & "= " & ChrW(9) & ToSTR(.EnthalpyConstant(index, column)), -1)
                             Next column
 
                             'insert the enthalpy curve into the combobox (#100 to distinguish from the density curves (200))
                             For i As Integer = 0 To index
                                 If i = index Then
                                     'no curve has yet been inserted at this position, so add it at the end
-                                    CMB_GraphPropertyTypes.AFTListInsert(i, "Enthalpy at " & ToSTR(.EnthalpyTablePressurePoint(index)) & " " & .Pressure_EnthalpyUnits, 100 + index)
+                                    CMB_GraphPropertyTypes.RENVEVIAListInsert(i, "Enthalpy at " & ToSTR(.EnthalpyTablePressurePoint(index)) & " " & .Pressure_EnthalpyUnits, 100 + index)
                                     Exit For
                                 Else
                                     TempString = CMB_GraphPropertyTypes.Items(i).ToString
@@ -1279,7 +1279,7 @@ Partial Friend Class DBManage_Fluid_Form
                                     ' both sides of the comparison use the rounded value shown in
                                     ' the combo text rather than the stored number.
                                     If Double.Parse(PressureTocompareStr) < PressureToCompare Then
-                                        CMB_GraphPropertyTypes.AFTListInsert(i, "Enthalpy at " & ToSTR(.EnthalpyTablePressurePoint(index)) & " " & .Pressure_EnthalpyUnits, 100 + index)
+                                        CMB_GraphPropertyTypes.RENVEVIAListInsert(i, "Enthalpy at " & ToSTR(.EnthalpyTablePressurePoint(index)) & " " & .Pressure_EnthalpyUnits, 100 + index)
                                         Exit For
                                     End If
                                 End If
@@ -1288,40 +1288,40 @@ Partial Friend Class DBManage_Fluid_Form
                         Next
                     Case FluidCurveType.interpolatedDataType
                         For index = 0 To CurrentFluidObj.NumPressure_EnthalpyCurves - 1
-                            LST_Properties.AFTListAdd("at P= " & ToSTR(.EnthalpyTablePressurePoint(index)) & " " & .Pressure_EnthalpyUnits, -1)
+                            LST_Properties.RENVEVIAListAdd("at P= " & ToSTR(.EnthalpyTablePressurePoint(index)) & " " & .Pressure_EnthalpyUnits, -1)
                         Next index
                     End Select
 
                     'Density Table
-                    LST_Properties.AFTListAdd(" ", -1)
-                    LST_Properties.AFTListAdd("================================", -1)
-                    LST_Properties.AFTListAdd("Density Table:", -1)
+                    LST_Properties.RENVEVIAListAdd(" ", -1)
+                    LST_Properties.RENVEVIAListAdd("================================", -1)
+                    LST_Properties.RENVEVIAListAdd("Density Table:", -1)
                     ' The density table is listed only when its units exist and at least one
                     ' pressure curve is defined. Otherwise a single placeholder line is shown.
                     If UnitsExist(.DensityTableUnits) And .NumPressure_DensityCurves > 0 Then
-                        LST_Properties.AFTListAdd(" ", -1)
+                        LST_Properties.RENVEVIAListAdd(" ", -1)
                         'write the density table units (profile units) and indep var -T, P-T,
-                        LST_Properties.AFTListAdd("Rho (" & .DensityTableUnits & ") vs. Temperature (" & .TemperatureUnits & ")", -1)
+                        LST_Properties.RENVEVIAListAdd("Rho (" & .DensityTableUnits & ") vs. Temperature (" & .TemperatureUnits & ")", -1)
                         Select Case CurrentFluidObj.DensityTableCurveFitType
                         Case FluidCurveType.polynomialDataType
-                            LST_Properties.AFTListAdd("Rho(P,T) = a + bT + cT^2 + dT^3 + eT^4", -1)
+                            LST_Properties.RENVEVIAListAdd("Rho(P,T) = a + bT + cT^2 + dT^3 + eT^4", -1)
                             For index = 0 To CurrentFluidObj.NumPressure_DensityCurves - 1
-                                LST_Properties.AFTListAdd("at P= " & ToSTR(.DensityPressurePoint(index)) & " " & .Pressure_DensityUnits, -1)
+                                LST_Properties.RENVEVIAListAdd("at P= " & ToSTR(.DensityPressurePoint(index)) & " " & .Pressure_DensityUnits, -1)
                                 For column = 0 To CurrentFluidObj.NumDensityTableCurveFitConstants - 1
-                                    LST_Properties.AFTListAdd(Convert.ToChar(CInt(Asc("a") + column)) & "= " & ChrW(9) & ToSTR(.DensityTableConstant(index, column)), -1)
+                                    LST_Properties.RENVEVIAListAdd(Convert.ToChar(CInt(Asc("a") + column)) & "= " & ChrW(9) & ToSTR(.DensityTableConstant(index, column)), -1)
                                 Next column
                                 'insert the density curve into the combobox (#200 began as a number to distinguish from the enthalpy (100 range))
                                 For i As Integer = 0 To index
                                     If i = index Then
                                         'no curve has yet been inserted at this position, so add it at the end
-                                        CMB_GraphPropertyTypes.AFTListInsert(i, "Density at " & ToSTR(.DensityTablePressurePoint(index)) & " " & .Pressure_DensityUnits, 200 + index)
+                                        CMB_GraphPropertyTypes.RENVEVIAListInsert(i, "Density at " & ToSTR(.DensityTablePressurePoint(index)) & " " & .Pressure_DensityUnits, 200 + index)
                                         Exit For
                                     Else
                                         TempString = CMB_GraphPropertyTypes.Items(i).ToString
                                         Dim PressureToCompare As Double = Double.Parse(TempString.Substring(("Density at ").Length, TempString.Length - ("Density at ").Length - (.Pressure_DensityUnits).Length - 1))
                                         Dim PressureTocompareStr As String = ToSTR(.DensityTablePressurePoint(index))
                                         If Double.Parse(PressureTocompareStr) < PressureToCompare Then
-                                            CMB_GraphPropertyTypes.AFTListInsert(i, "Density at " & ToSTR(.DensityTablePressurePoint(index)) & " " & .Pressure_DensityUnits, 200 + index)
+                                            CMB_GraphPropertyTypes.RENVEVIAListInsert(i, "Density at " & ToSTR(.DensityTablePressurePoint(index)) & " " & .Pressure_DensityUnits, 200 + index)
                                             Exit For
                                         End If
                                     End If
@@ -1329,31 +1329,31 @@ Partial Friend Class DBManage_Fluid_Form
                             Next index
                         Case FluidCurveType.interpolatedDataType
                             For index = 0 To CurrentFluidObj.NumPressure_DensityCurves - 1
-                                LST_Properties.AFTListAdd("at P= " & ToSTR(.DensityPressurePoint(index)) & " " & .Pressure_DensityUnits, -1)
+                                LST_Properties.RENVEVIAListAdd("at P= " & ToSTR(.DensityPressurePoint(index)) & " " & .Pressure_DensityUnits, -1)
                             Next index
                         End Select
                     Else
-                        LST_Properties.AFTListAdd("  No Density Data Defined", -1)
+                        LST_Properties.RENVEVIAListAdd("  No Density Data Defined", -1)
                     End If
 
-                    LST_Properties.AFTListAdd(" ", -1)
-                    LST_Properties.AFTListAdd("================================", -1)
-                    LST_Properties.AFTListAdd("Saturation Pressure:", -1)
+                    LST_Properties.RENVEVIAListAdd(" ", -1)
+                    LST_Properties.RENVEVIAListAdd("================================", -1)
+                    LST_Properties.RENVEVIAListAdd("Saturation Pressure:", -1)
                     TempString = "Temperature (deg. K)"
                     Select Case .VaporPressureCurveFitType
                     Case FluidCurveType.interpolatedDataType
                         If .RawDataSet.NumDataPoints = 0 Then
-                            LST_Properties.AFTListAdd("Not defined", -1)
+                            LST_Properties.RENVEVIAListAdd("Not defined", -1)
                         Else
                             column = .InterpolatedColumn(Fluid_Mod.FluidPropertyCalcTypeEnum.fluidPropertyVaporPressure)
                             DataString = .RawDataSet.DataList(column, True, sepTypeEnum.sepTypeTab, True, False, False)
                             If Not DataString Is Nothing Then
-                                LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
-                                LST_Properties.AFTListAdd("Pv (" & .VaporPressureUnits & ") vs. " & TempString, -1)
-                                LST_Properties.AFTListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
+                                LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
+                                LST_Properties.RENVEVIAListAdd("Pv (" & .VaporPressureUnits & ") vs. " & TempString, -1)
+                                LST_Properties.RENVEVIAListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
                                 AddStringArrayToListBox(LST_Properties, DataString, True)
                             Else
-                                LST_Properties.AFTListAdd("Not defined", -1)
+                                LST_Properties.RENVEVIAListAdd("Not defined", -1)
                             End If
                         End If
                     Case FluidCurveType.polynomialDataType
@@ -1365,13 +1365,13 @@ Partial Friend Class DBManage_Fluid_Form
                             End If
                         Next
                         If Not PolynomialDefined Then
-                            LST_Properties.AFTListAdd("Not defined", -1)
+                            LST_Properties.RENVEVIAListAdd("Not defined", -1)
                         Else
-                            LST_Properties.AFTListAdd("Polynomial", -1)
-                            LST_Properties.AFTListAdd("Pv (" & .VaporPressureUnits & ") vs. " & TempString, -1)
-                            LST_Properties.AFTListAdd("Pv(" & PropertyConstantsText & ") = a + b" & PropertyConstantsText & " + c" & PropertyConstantsText & "^2 + d" & PropertyConstantsText & "^3 + e" & PropertyConstantsText & "^4", -1)
+                            LST_Properties.RENVEVIAListAdd("Polynomial", -1)
+                            LST_Properties.RENVEVIAListAdd("Pv (" & .VaporPressureUnits & ") vs. " & TempString, -1)
+                            LST_Properties.RENVEVIAListAdd("Pv(" & PropertyConstantsText & ") = a + b" & PropertyConstantsText & " + c" & PropertyConstantsText & "^2 + d" & PropertyConstantsText & "^3 + e" & PropertyConstantsText & "^4", -1)
                             For index = 0 To CurrentFluidObj.NumVaporPressureCurveFitConstants - 1
-                                LST_Properties.AFTListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.VaporPressureConstant(index)), -1)
+                                LST_Properties.RENVEVIAListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.VaporPressureConstant(index)), -1)
                             Next index
                         End If
                     Case FluidCurveType.vaporPressureFunctionType
@@ -1385,13 +1385,13 @@ Partial Friend Class DBManage_Fluid_Form
                             End If
                         Next
                         If Not FunctionDefined Then
-                            LST_Properties.AFTListAdd("No Saturation Pressure Data Defined", -1)
+                            LST_Properties.RENVEVIAListAdd("No Saturation Pressure Data Defined", -1)
                         Else
-                            LST_Properties.AFTListAdd("Function", -1)
-                            LST_Properties.AFTListAdd("Pv (" & .VaporPressureUnits & ") vs. " & TempString, -1)
-                            LST_Properties.AFTListAdd("Pv(" & PropertyConstantsText & ") = 10^(a + b /" & PropertyConstantsText & " + c * LN(" & PropertyConstantsText & ") + d" & PropertyConstantsText & " + e" & PropertyConstantsText & "^2)", -1)
+                            LST_Properties.RENVEVIAListAdd("Function", -1)
+                            LST_Properties.RENVEVIAListAdd("Pv (" & .VaporPressureUnits & ") vs. " & TempString, -1)
+                            LST_Properties.RENVEVIAListAdd("Pv(" & PropertyConstantsText & ") = 10^(a + b /" & PropertyConstantsText & " + c * LN(" & PropertyConstantsText & ") + d" & PropertyConstantsText & " + e" & PropertyConstantsText & "^2)", -1)
                             For index = 0 To CurrentFluidObj.NumVaporPressureCurveFitConstants - 1
-                                LST_Properties.AFTListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.VaporPressureConstant(index)), -1)
+                                LST_Properties.RENVEVIAListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.VaporPressureConstant(index)), -1)
                             Next index
                         End If
                     Case FluidCurveType.functionLogTemplate
@@ -1403,13 +1403,13 @@ Partial Friend Class DBManage_Fluid_Form
                             End If
                         Next
                         If Not FunctionDefined Then
-                            LST_Properties.AFTListAdd("No Saturation Pressure Data Defined", -1)
+                            LST_Properties.RENVEVIAListAdd("No Saturation Pressure Data Defined", -1)
                         Else
-                            LST_Properties.AFTListAdd("Function", -1)
-                            LST_Properties.AFTListAdd("Pv (" & .VaporPressureUnits & ") vs. " & TempString, -1)
-                            LST_Properties.AFTListAdd("Pv(" & PropertyConstantsText & ") = 10^(a + b /" & PropertyConstantsText & " + c * Log10(" & PropertyConstantsText & ") + d" & PropertyConstantsText & " + e" & PropertyConstantsText & "^2)", -1)
+                            LST_Properties.RENVEVIAListAdd("Function", -1)
+                            LST_Properties.RENVEVIAListAdd("Pv (" & .VaporPressureUnits & ") vs. " & TempString, -1)
+                            LST_Properties.RENVEVIAListAdd("Pv(" & PropertyConstantsText & ") = 10^(a + b /" & PropertyConstantsText & " + c * Log10(" & PropertyConstantsText & ") + d" & PropertyConstantsText & " + e" & PropertyConstantsText & "^2)", -1)
                             For index = 0 To CurrentFluidObj.NumVaporPressureCurveFitConstants - 1
-                                LST_Properties.AFTListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.VaporPressureConstant(index)), -1)
+                                LST_Properties.RENVEVIAListAdd(Convert.ToChar(CInt(Asc("a") + index)) & "= " & ChrW(9) & ToSTR(.VaporPressureConstant(index)), -1)
                             Next index
                         End If
                     Case FluidCurveType.angaretisDataType

@@ -19,14 +19,14 @@ Partial Class DBManage_Insulation_Form
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents BTN_Graph As System.Windows.Forms.Button
-    Public WithEvents CMB_GraphPropertyTypes As AFTComboBox
+    Public WithEvents CMB_GraphPropertyTypes As RENVEVIAComboBox
     Public WithEvents FRA_Graph As System.Windows.Forms.GroupBox
-    Public WithEvents LST_Properties As AFTListBox
+    Public WithEvents LST_Properties As RENVEVIAListBox
     Public WithEvents BTN_ChangeInsulationName As System.Windows.Forms.Button
     Public WithEvents BTN_AddInsulation As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteInsulation As System.Windows.Forms.Button
     Public WithEvents BTN_EditInsulationConstants As System.Windows.Forms.Button
-    Public WithEvents LST_Insulation As AFTListBox
+    Public WithEvents LST_Insulation As RENVEVIAListBox
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_Properties As System.Windows.Forms.Label
     Public WithEvents LBL_Fluid As System.Windows.Forms.Label
@@ -46,9 +46,9 @@ Partial Class DBManage_Insulation_Form
         Me.LBL_Properties = New System.Windows.Forms.Label()
         Me.LBL_Fluid = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.CMB_GraphPropertyTypes = New AFTComboBox()
-        Me.LST_Properties = New AFTListBox()
-        Me.LST_Insulation = New AFTListBox()
+        Me.CMB_GraphPropertyTypes = New RENVEVIAComboBox()
+        Me.LST_Properties = New RENVEVIAListBox()
+        Me.LST_Insulation = New RENVEVIAListBox()
         Me.FRA_Graph.SuspendLayout
         Me.SuspendLayout
         '

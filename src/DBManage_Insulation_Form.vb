@@ -55,7 +55,7 @@ Friend Class DBManage_Insulation_Form
         ' The item's value must be the index into CustomInsulationObj, because the other handlers
         ' look up CustomInsulationObj(SelectedItem.Value). This relies on the new entry sitting at
         ' NumCustomInsulations after AddCustomInsulation, so it must follow that call.
-        LST_Insulation.AFTListAdd(CurrentInsulationObj.Name, NumCustomInsulations)
+        LST_Insulation.RENVEVIAListAdd(CurrentInsulationObj.Name, NumCustomInsulations)
 
         ' Setting SelectedIndex raises SelectedIndexChanged. That handler reloads
         ' CurrentInsulationObj from the library by name and redraws the property list and graph.
@@ -77,7 +77,7 @@ Friend Class DBManage_Insulation_Form
     ''' Insulation.
     ''' </summary>
     Private Sub LoadPhysicalPropertyTypes()
-        Dim CMB As AFTComboBox
+        Dim CMB As RENVEVIAComboBox
         Dim IND_Pr As Integer
         Dim Pi As Insulation
 
@@ -92,11 +92,11 @@ Friend Class DBManage_Insulation_Form
             .BindStart()
             For IND_Pr = 0 To 2
                 If Pi.PhysicalPropertyIsPolynomial(IND_Pr) Then
-                    CMB.AFTListAdd(GetInsulationPropertyText(IND_Pr, False), IND_Pr)
+                    CMB.RENVEVIAListAdd(GetInsulationPropertyText(IND_Pr, False), IND_Pr)
                 End If
             Next IND_Pr
             .BindEnd()
-            If CMB.AFTList.Count > 0 And CMB.SelectedIndex < 0 Then CMB.SelectedIndex = 0
+            If CMB.RENVEVIAList.Count > 0 And CMB.SelectedIndex < 0 Then CMB.SelectedIndex = 0
         End With
         CMB = Nothing
         Pi = Nothing
@@ -259,7 +259,7 @@ Friend Class DBManage_Insulation_Form
         End If
 
         ' The combo item's value is the property index, 0 to 2, used for every lookup below.
-        IND_P = CMB_GraphPropertyTypes.AFTListSelectedValue()
+        IND_P = CMB_GraphPropertyTypes.RENVEVIAListSelectedValue()
         With FORMQuickGraph
             .LBL_Text_0.Text = CurrentInsulationObj.Name
             .GRA_Curve.Series.Clear()
@@ -355,7 +355,7 @@ Friend Class DBManage_Insulation_Form
         CurrentInsulationObj = New Insulation
         LoadPhysicalPropertyTypes()
         Load_User_Insulations()
-        Dim Indent As Integer = SetTabStopsInAFTListBox(LST_Insulation, New Integer() {80})
+        Dim Indent As Integer = SetTabStopsInRENVEVIAListBox(LST_Insulation, New Integer() {80})
         ' FORMQuickGraph is created once with this form and reused. Each draw clears its series
         ' first.
         ShowFormInControl(Panel1, FORMQuickGraph, DockStyle.Fill)
@@ -379,7 +379,7 @@ Friend Class DBManage_Insulation_Form
         LST_Insulation.BindStart()
         For I = 1 To NumCustomInsulations
             If Not DatabaseObj(CustomInsulationObj(I).DBSourceNum).DBSourceType = DBSourceTypeEnum.UserTextFileSourceType Or ListIndex Then
-                LST_Insulation.AFTListAdd(CustomInsulationObj(I).Name, I)
+                LST_Insulation.RENVEVIAListAdd(CustomInsulationObj(I).Name, I)
             End If
         Next I
         LST_Insulation.BindEnd()
@@ -426,32 +426,32 @@ Friend Class DBManage_Insulation_Form
             End If
             Dim sTitle As String = FluidIndVarText(0, True, 0) & " (" & .TemperatureUnits & ")"
             Dim P As String = "T"
-            LST_Properties.AFTListAdd("Max Temperature= " & ToSTR(.MaxTemp) & " (" & .TemperatureUnits & ")", -1)
-            LST_Properties.AFTListAdd("Min Temperature= " & ToSTR(.MinTemp) & " (" & .TemperatureUnits & ")", -1)
+            LST_Properties.RENVEVIAListAdd("Max Temperature= " & ToSTR(.MaxTemp) & " (" & .TemperatureUnits & ")", -1)
+            LST_Properties.RENVEVIAListAdd("Min Temperature= " & ToSTR(.MinTemp) & " (" & .TemperatureUnits & ")", -1)
             For IND_P As Integer = 0 To 2
                 If .PhysicalPropertyIsPolynomial(IND_P) Then
-                    LST_Properties.AFTListAdd("================================", -1)
-                    LST_Properties.AFTListAdd(GetInsulationPropertyText(IND_P, False) & ":", -1)
+                    LST_Properties.RENVEVIAListAdd("================================", -1)
+                    LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(IND_P, False) & ":", -1)
                     Select Case .CurveFitType(IND_P)
                         Case CurveFitTypeEnum.CurveFitTypePolynomial
                             If .NumCurveFitConsts(IND_P) = 0 Then
-                                LST_Properties.AFTListAdd("Not defined", -1)
+                                LST_Properties.RENVEVIAListAdd("Not defined", -1)
                             Else
-                                LST_Properties.AFTListAdd("Polynomial", -1)
-                                LST_Properties.AFTListAdd(GetInsulationPropertyText(IND_P, True) & " (" & .PropertyUnits(IND_P) & ") vs. " & sTitle, -1)
-                                LST_Properties.AFTListAdd(GetInsulationPropertyText(IND_P, True) & "(" & P & ") = a + b" & P & " + c" & P & "^2 + d" & P & "^3 + e" & P & "^4", -1)
+                                LST_Properties.RENVEVIAListAdd("Polynomial", -1)
+                                LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(IND_P, True) & " (" & .PropertyUnits(IND_P) & ") vs. " & sTitle, -1)
+                                LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(IND_P, True) & "(" & P & ") = a + b" & P & " + c" & P & "^2 + d" & P & "^3 + e" & P & "^4", -1)
                                 For ii As Integer = 0 To .NumCurveFitConsts(IND_P) - 1
-                                    LST_Properties.AFTListAdd(Convert.ToChar(97 + ii) & "= " & vbTab & ToSTR(CurrentInsulationObj(IND_P, ii)), -1)
+                                    LST_Properties.RENVEVIAListAdd(Convert.ToChar(97 + ii) & "= " & vbTab & ToSTR(CurrentInsulationObj(IND_P, ii)), -1)
                                 Next ii
                             End If
                         Case CurveFitTypeEnum.CurveFitTypeTable
                             If .RawDataSet.NumDataPoints = 0 Then
-                                LST_Properties.AFTListAdd("Not defined", -1)
+                                LST_Properties.RENVEVIAListAdd("Not defined", -1)
                             Else
                                 Dim X_Ind As Integer = .InterpolatedColumn(IND_P)
-                                LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
-                                LST_Properties.AFTListAdd(GetInsulationPropertyText(IND_P, True) & " (" & .PropertyUnits(IND_P) & ") vs. " & sTitle, -1)
-                                LST_Properties.AFTListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
+                                LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
+                                LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(IND_P, True) & " (" & .PropertyUnits(IND_P) & ") vs. " & sTitle, -1)
+                                LST_Properties.RENVEVIAListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
                                 Dim Str_Renamed() As String = .RawDataSet.DataList(X_Ind, True, sepTypeEnum.sepTypeTab, True, False, False)
                                 AddStringArrayToListBox(LST_Properties, Str_Renamed, True)
                             End If
@@ -459,12 +459,12 @@ Friend Class DBManage_Insulation_Form
                 ' A used property that is not polynomial is shown as one constant at index 0, and
                 ' only for property 0.
                 ElseIf .PhysicalPropertyIsUsed(IND_P) Then
-                    LST_Properties.AFTListAdd("================================", -1)
-                    LST_Properties.AFTListAdd(GetInsulationPropertyText(IND_P, False) & ":", -1)
+                    LST_Properties.RENVEVIAListAdd("================================", -1)
+                    LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(IND_P, False) & ":", -1)
                     If IND_P Then 'Any Properties in the future that are not graphed go here (not currently used)
                         'DO NOTHING
                     Else
-                        LST_Properties.AFTListAdd(GetInsulationPropertyText(IND_P, True) & " = " & ToSTR(CurrentInsulationObj(IND_P, 0)) & " (" & .PropertyUnits(IND_P) & ")", -1)
+                        LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(IND_P, True) & " = " & ToSTR(CurrentInsulationObj(IND_P, 0)) & " (" & .PropertyUnits(IND_P) & ")", -1)
                     End If
                 End If
             Next IND_P

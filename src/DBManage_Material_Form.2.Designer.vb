@@ -1,9 +1,9 @@
 Partial Class DBManage_Material_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents TAB_PipeThermophysicalProperties As CodeBase.AFTTabPage
-    Public WithEvents TAB_Specs As CodeBase.AFTTab
-    Public WithEvents LST_Summary As CodeBase.AFTListBox
+    Public WithEvents TAB_PipeThermophysicalProperties As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_Specs As CodeBase.RENVEVIATab
+    Public WithEvents LST_Summary As CodeBase.RENVEVIAListBox
     Public WithEvents BTN_Edit As System.Windows.Forms.Button
     Public WithEvents BTN_Delete As System.Windows.Forms.Button
     Public WithEvents BTN_New As System.Windows.Forms.Button

@@ -9,8 +9,8 @@ Partial Class DBManage_Material_Form
 		Me.BTN_ExpandNode = New System.Windows.Forms.Button
 		Me.BTN_CollapseTree = New System.Windows.Forms.Button
 		Me.BTN_ExpandTree = New System.Windows.Forms.Button
-		Me.TAB_Specs = New AFTTab
-		Me.TAB_FrictionDataSets = New AFTTabPage
+		Me.TAB_Specs = New RENVEVIATab
+		Me.TAB_FrictionDataSets = New RENVEVIATabPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.BTN_EditFrictionDataSet = New System.Windows.Forms.Button
 		Me.BTN_SetAsDefaultFrictionDataSet = New System.Windows.Forms.Button
@@ -18,7 +18,7 @@ Partial Class DBManage_Material_Form
 		Me.BTN_DeleteFrictionDataSet = New System.Windows.Forms.Button
 		Me.BTN_SetAsDefaultFrictionAll = New System.Windows.Forms.Button
 		Me.LVW_FrictionDataSets = New System.Windows.Forms.ListView
-		Me.TAB_InsulationDataSets = New AFTTabPage
+		Me.TAB_InsulationDataSets = New RENVEVIATabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.BTN_SetAsDefaultInsulationAll = New System.Windows.Forms.Button
 		Me.BTN_DeleteInsulationDataSet = New System.Windows.Forms.Button
@@ -26,14 +26,14 @@ Partial Class DBManage_Material_Form
 		Me.BTN_SetAsDefaultInsulationDataSet = New System.Windows.Forms.Button
 		Me.BTN_EditInsulationDataSet = New System.Windows.Forms.Button
 		Me.LVW_InsulationDataSets = New System.Windows.Forms.ListView
-		Me.TAB_PipeThermophysicalProperties = New AFTTabPage
+		Me.TAB_PipeThermophysicalProperties = New RENVEVIATabPage
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
 		Me.FRM_Graph = New System.Windows.Forms.GroupBox
-		Me.CMB_GraphPropertyTypes = New AFTComboBox
+		Me.CMB_GraphPropertyTypes = New RENVEVIAComboBox
 		Me.BTN_Graph = New System.Windows.Forms.Button
 		Me.BTN_SpecifyPhysicalProperties = New System.Windows.Forms.Button
 		Me.GRD_PhysicalProperties = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-		Me.LST_Summary = New AFTListBox
+		Me.LST_Summary = New RENVEVIAListBox
 		Me.BTN_Edit = New System.Windows.Forms.Button
 		Me.BTN_Delete = New System.Windows.Forms.Button
 		Me.BTN_New = New System.Windows.Forms.Button

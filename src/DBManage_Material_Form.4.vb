@@ -20,7 +20,7 @@ Partial Friend Class DBManage_Material_Form
         Dim Curve(4) As Single 'variable to hold curve fit constants for custom Material
         ' In EXE_Mode, a failing line is skipped, so the graph may be built from partial data.
         If EXE_Mode Then On Error Resume Next
-        Dim PropertyIndex As Int32 = CMB_GraphPropertyTypes.AFTListSelectedValue()
+        Dim PropertyIndex As Int32 = CMB_GraphPropertyTypes.RENVEVIAListSelectedValue()
         Dim MaterialIndex As Int32 = GetMaterialIndex()
 
         ' Or evaluates both tests, so PropertyUnits is read even when there are no constants.
@@ -181,27 +181,27 @@ Partial Friend Class DBManage_Material_Form
                     ' Only source types 2 and 4 are offered as the target library. Any other
                     ' source falls back to library 2.
                     If DatabaseObj(NewDBIndex).DBSourceType = 2 Or DatabaseObj(NewDBIndex).DBSourceType = 4 Then
-                        .CMB_DataBase.AFTListSetSelectedItem(NewDBIndex, True)
+                        .CMB_DataBase.RENVEVIAListSetSelectedItem(NewDBIndex, True)
                     Else
-                        .CMB_DataBase.AFTListSetSelectedItem(2, True)
+                        .CMB_DataBase.RENVEVIAListSetSelectedItem(2, True)
                     End If
                     .CMB_DataBase.Enabled = True
                     .TXT_Material.Text = CMSTObj.MaterialName
                     .TXT_Size.Text = CMSTObj.Name
                     .Geometry = CMSTObj.MaterialGeometry
-                    .CMB_Geometry.SelectedIndex = .CMB_Geometry.AFTListGetIndex(.Geometry)
+                    .CMB_Geometry.SelectedIndex = .CMB_Geometry.RENVEVIAListGetIndex(.Geometry)
 
                 Case Is = editEnum.editNewSize
                     NewDBIndex = CMSTObj.MSTSourceDBIndex
                     If DatabaseObj(NewDBIndex).DBSourceType = 2 Or DatabaseObj(NewDBIndex).DBSourceType = 4 Then
-                        .CMB_DataBase.AFTListSetSelectedItem(NewDBIndex, True)
+                        .CMB_DataBase.RENVEVIAListSetSelectedItem(NewDBIndex, True)
                     Else
-                        .CMB_DataBase.AFTListSetSelectedItem(2, True)
+                        .CMB_DataBase.RENVEVIAListSetSelectedItem(2, True)
                     End If
                     .CMB_DataBase.Enabled = True
                     .TXT_Material.Text = CMSTObj.Name
                     .Geometry = CMSTObj.Geometry
-                    .CMB_Geometry.SelectedIndex = .CMB_Geometry.AFTListGetIndex(.Geometry)
+                    .CMB_Geometry.SelectedIndex = .CMB_Geometry.RENVEVIAListGetIndex(.Geometry)
 
             End Select
 
@@ -260,9 +260,9 @@ Partial Friend Class DBManage_Material_Form
             With frm
                 NewDBIndex = CMSTObj.MSTSourceDBIndex
                 If DatabaseObj(NewDBIndex).DBSourceType = 2 Or DatabaseObj(NewDBIndex).DBSourceType = 4 Then
-                    .CMB_DataBase.AFTListSetSelectedItem(NewDBIndex, True)
+                    .CMB_DataBase.RENVEVIAListSetSelectedItem(NewDBIndex, True)
                 Else
-                    .CMB_DataBase.AFTListSetSelectedItem(2, True)
+                    .CMB_DataBase.RENVEVIAListSetSelectedItem(2, True)
                 End If
                 .CMB_DataBase.Enabled = True
                 .TXT_Material.Text = CMSTObj.MaterialName
@@ -274,7 +274,7 @@ Partial Friend Class DBManage_Material_Form
                 Found = Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, CMSTObj.IDUnits, False, False, False)
                 If Not Found Then
                     Dim CustomUnit As String = GetCustomDisplayUnit(10, CMSTObj.IDUnits)
-                    .CMB_InnerDiameterUnits.AFTListAdd(CustomUnit, CMSTObj.IDUnits, -1)
+                    .CMB_InnerDiameterUnits.RENVEVIAListAdd(CustomUnit, CMSTObj.IDUnits, -1)
                     Found = Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, CMSTObj.IDUnits, False, False, False)
                 End If
                 ' Wall thickness is filled only when its unit exists and is found in the list.
@@ -295,9 +295,9 @@ Partial Friend Class DBManage_Material_Form
             With frm
                 NewDBIndex = CMSTObj.MSTSourceDBIndex
                 If DatabaseObj(NewDBIndex).DBSourceType = 2 Or DatabaseObj(NewDBIndex).DBSourceType = 4 Then
-                    .CMB_DataBase.AFTListSetSelectedItem(NewDBIndex, True)
+                    .CMB_DataBase.RENVEVIAListSetSelectedItem(NewDBIndex, True)
                 Else
-                    .CMB_DataBase.AFTListSetSelectedItem(2, True)
+                    .CMB_DataBase.RENVEVIAListSetSelectedItem(2, True)
                 End If
                 .CMB_DataBase.Enabled = True
                 .TXT_Material.Text = CMSTObj.MaterialName
@@ -310,9 +310,9 @@ Partial Friend Class DBManage_Material_Form
             With frm
                 NewDBIndex = CMSTObj.MSTSourceDBIndex
                 If DatabaseObj(NewDBIndex).DBSourceType = 2 Or DatabaseObj(NewDBIndex).DBSourceType = 4 Then
-                    .CMB_DataBase.AFTListSetSelectedItem(NewDBIndex, True)
+                    .CMB_DataBase.RENVEVIAListSetSelectedItem(NewDBIndex, True)
                 Else
-                    .CMB_DataBase.AFTListSetSelectedItem(2, True)
+                    .CMB_DataBase.RENVEVIAListSetSelectedItem(2, True)
                 End If
                 .CMB_DataBase.Enabled = True
                 .TXT_Material.Text = CMSTObj.Name

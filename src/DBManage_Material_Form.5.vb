@@ -402,7 +402,7 @@ Partial Friend Class DBManage_Material_Form
                     ' parents, e.g. type 2 of size 3 of material 1 gives "t2 s3 m1".
                     MatKey = "m" & CommonStrings.ToSTR(MatI)
                     Select Case ComponentData.GetMatDBSourceType(.MSTSourceDBIndex)
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                             ' Image indexes follow one pattern per level, with the material base
                             ' 1, size 4 and type 7. Internal or RENVEVIA items get the base, user
                             ' items base + 2, and all others base + 1. Index 0 is the root.
@@ -416,7 +416,7 @@ Partial Friend Class DBManage_Material_Form
                         With ComponentData.PipeMaterialList(MatI).PipeSize(SizeI)
                             SizeKey = "s" & CommonStrings.ToSTR(SizeI) & " " & MatKey
                             Select Case ComponentData.GetMatDBSourceType(.MSTSourceDBIndex)
-                                Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                                Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                                     NewNode = AddNodeToTreeView(TVW_Materials, MatKey, SizeKey, .Name, 4, Nothing)
                                 Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                                     NewNode = AddNodeToTreeView(TVW_Materials, MatKey, SizeKey, .Name, 6, Nothing)
@@ -427,7 +427,7 @@ Partial Friend Class DBManage_Material_Form
                                 TypeKey = "t" & CommonStrings.ToSTR(TypeI) & " " & SizeKey
                                 With .PipeType(TypeI)
                                     Select Case ComponentData.GetMatDBSourceType(.MSTSourceDBIndex)
-                                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                                             NewNode = AddNodeToTreeView(TVW_Materials, SizeKey, TypeKey, .Name, 7, Nothing)
                                         Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                                             NewNode = AddNodeToTreeView(TVW_Materials, SizeKey, TypeKey, .Name, 9, Nothing)

@@ -263,10 +263,10 @@ Partial Friend Class DBManage_Material_Form
 		With CMB_GraphPropertyTypes
 			.BindStart()
 			For Index = 0 To 4
-				If LocalMST.PhysicalPropertyIsPolynomial(Index) Then .AFTListAdd(GetPipeMaterialPropertyText(Index, False), Index)
+				If LocalMST.PhysicalPropertyIsPolynomial(Index) Then .RENVEVIAListAdd(GetPipeMaterialPropertyText(Index, False), Index)
 			Next 
 			.BindEnd()
-			If .AFTList.Count > 0 Then .AFTListSetSelectedItem(1,True)
+			If .RENVEVIAList.Count > 0 Then .RENVEVIAListSetSelectedItem(1,True)
 		End With
 		
 		LocalMST = Nothing

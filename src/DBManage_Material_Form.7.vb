@@ -80,39 +80,39 @@ Partial Friend Class DBManage_Material_Form
         If LocalTypeIndex > 0 Then
             'TYPE INDICATED
             With PipeMaterialList(LocalMaterialIndex).PipeSize(LocalSizeIndex).PipeType(LocalTypeIndex)
-                LST_Summary.AFTListAdd("Library= " & DatabaseObj(.MSTSourceDBIndex).Description)
-                LST_Summary.AFTListAdd("Location= " & DatabaseObj(.MSTSourceDBIndex).FileName)
-                LST_Summary.AFTListAdd("Material= " & .MaterialName)
-                LST_Summary.AFTListAdd("Size=     " & .SizeName)
-                LST_Summary.AFTListAdd("Type=     " & .Name)
-                LST_Summary.AFTListAdd("Diameter= " & CommonStrings.ToSTR(.ID) & " " & .IDUnits)
+                LST_Summary.RENVEVIAListAdd("Library= " & DatabaseObj(.MSTSourceDBIndex).Description)
+                LST_Summary.RENVEVIAListAdd("Location= " & DatabaseObj(.MSTSourceDBIndex).FileName)
+                LST_Summary.RENVEVIAListAdd("Material= " & .MaterialName)
+                LST_Summary.RENVEVIAListAdd("Size=     " & .SizeName)
+                LST_Summary.RENVEVIAListAdd("Type=     " & .Name)
+                LST_Summary.RENVEVIAListAdd("Diameter= " & CommonStrings.ToSTR(.ID) & " " & .IDUnits)
                 ' Every geometry other than cylindrical is assumed to have a larger enum value
                 ' than pipeGeomCylindrical. Helical shows only NonCylinder1, while the other
                 ' shapes show both dimensions.
                 If .MaterialGeometry > PipeGeomEnum.pipeGeomCylindrical Then 'This is an AIR or GAS Duct.
-                    LST_Summary.AFTListAdd("Geometry= " & GeometryText(.MaterialGeometry))
+                    LST_Summary.RENVEVIAListAdd("Geometry= " & GeometryText(.MaterialGeometry))
                     Select Case .MaterialGeometry
                         Case PipeGeomEnum.pipeGeomAnnulus
-                            LST_Summary.AFTListAdd("Outer ID= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units)
-                            LST_Summary.AFTListAdd("Inner ID= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units)
+                            LST_Summary.RENVEVIAListAdd("Outer ID= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units)
+                            LST_Summary.RENVEVIAListAdd("Inner ID= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units)
 
                         Case PipeGeomEnum.pipeGeomRectangular
-                            LST_Summary.AFTListAdd("Duct Width= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units)
-                            LST_Summary.AFTListAdd("Duct Height= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units)
+                            LST_Summary.RENVEVIAListAdd("Duct Width= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units)
+                            LST_Summary.RENVEVIAListAdd("Duct Height= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units)
 
                         Case PipeGeomEnum.pipeGeomNonCylinder
-                            LST_Summary.AFTListAdd("Flow Area= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units)
-                            LST_Summary.AFTListAdd("Wetter Perimeter= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units)
+                            LST_Summary.RENVEVIAListAdd("Flow Area= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units)
+                            LST_Summary.RENVEVIAListAdd("Wetter Perimeter= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units)
 
                         Case PipeGeomEnum.pipeGeomHelical
 
-                            LST_Summary.AFTListAdd("Coil Diameter= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units)
+                            LST_Summary.RENVEVIAListAdd("Coil Diameter= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units)
                     End Select
                 End If
 
                 ' The wall thickness line is only added when units are present.
                 If CommonStrings.UnitsExist(.WallThicknessUnits) Then
-                    LST_Summary.AFTListAdd("Wall Thickness= " & CommonStrings.ToSTR(.WallThickness) & " " & .WallThicknessUnits)
+                    LST_Summary.RENVEVIAListAdd("Wall Thickness= " & CommonStrings.ToSTR(.WallThickness) & " " & .WallThicknessUnits)
                 End If
             End With
 
@@ -153,11 +153,11 @@ Partial Friend Class DBManage_Material_Form
                     Dim tempstring As String
                     tempstring = "Geometry= " & GeometryText(.MaterialGeometry)
                 End If
-                LST_Summary.AFTListAdd("Library= " & DatabaseObj(.MSTSourceDBIndex).Description)
-                LST_Summary.AFTListAdd("Location= " & DatabaseObj(.MSTSourceDBIndex).FileName)
-                LST_Summary.AFTListAdd("Material= " & .MaterialName)
-                LST_Summary.AFTListAdd("Size=     " & .Name)
-                LST_Summary.AFTListAdd("All Types")
+                LST_Summary.RENVEVIAListAdd("Library= " & DatabaseObj(.MSTSourceDBIndex).Description)
+                LST_Summary.RENVEVIAListAdd("Location= " & DatabaseObj(.MSTSourceDBIndex).FileName)
+                LST_Summary.RENVEVIAListAdd("Material= " & .MaterialName)
+                LST_Summary.RENVEVIAListAdd("Size=     " & .Name)
+                LST_Summary.RENVEVIAListAdd("All Types")
             End With
             'It is O.K. to add a new type
             BTN_New.Enabled = True
@@ -194,11 +194,11 @@ Partial Friend Class DBManage_Material_Form
                     Dim tempstring As String
                     tempstring = "Geometry= " & GeometryText(.Geometry)
                 End If
-                LST_Summary.AFTListAdd("Library= " & DatabaseObj(.MSTSourceDBIndex).Description)
-                LST_Summary.AFTListAdd("Location= " & DatabaseObj(.MSTSourceDBIndex).FileName)
-                LST_Summary.AFTListAdd("Material= " & .Name)
-                LST_Summary.AFTListAdd("All Sizes")
-                LST_Summary.AFTListAdd("All Types")
+                LST_Summary.RENVEVIAListAdd("Library= " & DatabaseObj(.MSTSourceDBIndex).Description)
+                LST_Summary.RENVEVIAListAdd("Location= " & DatabaseObj(.MSTSourceDBIndex).FileName)
+                LST_Summary.RENVEVIAListAdd("Material= " & .Name)
+                LST_Summary.RENVEVIAListAdd("All Sizes")
+                LST_Summary.RENVEVIAListAdd("All Types")
             End With
             'It is O.K. to add a new size
             'Check and see whether the source library allows edit and delete
@@ -233,9 +233,9 @@ Partial Friend Class DBManage_Material_Form
             BTN_Delete.Text = "&Delete Material..."
         Else
             'NO MATERIAL, SIZE OR TYPE SPECIFIED
-            LST_Summary.AFTListAdd("All Materials")
-            LST_Summary.AFTListAdd("All Sizes")
-            LST_Summary.AFTListAdd("All Types")
+            LST_Summary.RENVEVIAListAdd("All Materials")
+            LST_Summary.RENVEVIAListAdd("All Sizes")
+            LST_Summary.RENVEVIAListAdd("All Types")
             'It is O.K. to add a new material
             BTN_New.Enabled = True
             BTN_Edit.Enabled = False
@@ -258,7 +258,7 @@ Partial Friend Class DBManage_Material_Form
             ShowPhysicalProperties()
         End If
         With PipeMaterialList(LocalMaterialIndex)
-            LST_Summary.AFTListAdd("Number of Friction Data Sets= " & CommonStrings.ToSTR(.NumFrictionDataSets))
+            LST_Summary.RENVEVIAListAdd("Number of Friction Data Sets= " & CommonStrings.ToSTR(.NumFrictionDataSets))
         End With
 
         'Add friction data sets
@@ -315,7 +315,7 @@ Partial Friend Class DBManage_Material_Form
 
         'Add insulation data sets
         With PipeMaterialList(LocalMaterialIndex)
-            LST_Summary.AFTListAdd("Number of Insulation Data Sets= " & CommonStrings.ToSTR(.NumInsulationDataSets))
+            LST_Summary.RENVEVIAListAdd("Number of Insulation Data Sets= " & CommonStrings.ToSTR(.NumInsulationDataSets))
 
             For I = 1 To .NumInsulationDataSets
                 TempListItem = New ListViewItem

@@ -20,7 +20,7 @@ Imports DevExpress.Utils.Extensions
     Public WithEvents BTN_SetAsDefaultFrictionAll As Button
     Public WithEvents LVW_FrictionDataSets As ListView
     Public WithEvents _FRM_TabFolder_0 As Panel
-    Public WithEvents TAB_FrictionDataSets As AFTTabPage
+    Public WithEvents TAB_FrictionDataSets As RENVEVIATabPage
     Public WithEvents BTN_SetAsDefaultInsulationAll As Button
     Public WithEvents BTN_DeleteInsulationDataSet As Button
     Public WithEvents BTN_NewInsulationDataSet As Button
@@ -28,8 +28,8 @@ Imports DevExpress.Utils.Extensions
     Public WithEvents BTN_EditInsulationDataSet As Button
     Public WithEvents LVW_InsulationDataSets As ListView
     Public WithEvents _FRM_TabFolder_1 As Panel
-    Public WithEvents TAB_InsulationDataSets As AFTTabPage
-    Public WithEvents CMB_GraphPropertyTypes As AFTComboBox
+    Public WithEvents TAB_InsulationDataSets As RENVEVIATabPage
+    Public WithEvents CMB_GraphPropertyTypes As RENVEVIAComboBox
     Public WithEvents BTN_Graph As Button
     Public WithEvents FRM_Graph As GroupBox
     Public WithEvents BTN_SpecifyPhysicalProperties As Button

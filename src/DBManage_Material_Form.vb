@@ -161,7 +161,7 @@ Partial Friend Class DBManage_Material_Form
                 .TXT_Type.Text = dbPipe.Name
 
                 .Geometry = PipeMaterialList(MaterialIndex).Geometry
-                .CMB_Geometry.SelectedIndex = .CMB_Geometry.AFTListGetIndex(.Geometry)
+                .CMB_Geometry.SelectedIndex = .CMB_Geometry.RENVEVIAListGetIndex(.Geometry)
 
                 .TXT_InnerDiameter.Text = CommonStrings.ToSTR(dbPipe.ID)
                 FoundUnits = CommonControls.Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, dbPipe.IDUnits, False, False, False)
@@ -171,7 +171,7 @@ Partial Friend Class DBManage_Material_Form
                     ' In this case, you probably have user units specified.
                     ' Need to put then onto the ComboBox.
                     title = GetCustomDisplayUnit(10, dbPipe.IDUnits)
-                    .CMB_InnerDiameterUnits.AFTListAdd(title, dbPipe.IDUnits, -1)
+                    .CMB_InnerDiameterUnits.RENVEVIAListAdd(title, dbPipe.IDUnits, -1)
                     '' Now set this new value as current.
                     FoundUnits = CommonControls.Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, dbPipe.IDUnits, False, False, False)
                 End If
@@ -185,7 +185,7 @@ Partial Friend Class DBManage_Material_Form
                         ' In this case, you probably have user units specified.
                         ' Need to put then onto the ComboBox.
                         title = GetCustomDisplayUnit(10, dbPipe.NonCylinder1Units)
-                        .CMB_NonCylinder1Units.AFTListAdd(title, dbPipe.NonCylinder1Units, -1)
+                        .CMB_NonCylinder1Units.RENVEVIAListAdd(title, dbPipe.NonCylinder1Units, -1)
                         '' Now set this new value as current.
                         FoundUnits = CommonControls.Change_ComboBox_ListIndex(.CMB_NonCylinder1Units, dbPipe.NonCylinder1Units, False, False, False)
                     End If
@@ -198,7 +198,7 @@ Partial Friend Class DBManage_Material_Form
                         ' In this case, you probably have user units specified.
                         ' Need to put then onto the ComboBox.
                         title = GetCustomDisplayUnit(10, dbPipe.NonCylinder2Units)
-                        .CMB_NonCylinder2Units.AFTListAdd(title, dbPipe.NonCylinder2Units, -1)
+                        .CMB_NonCylinder2Units.RENVEVIAListAdd(title, dbPipe.NonCylinder2Units, -1)
                         '' Now set this new value as current.
                         FoundUnits = CommonControls.Change_ComboBox_ListIndex(.CMB_NonCylinder2Units, dbPipe.NonCylinder2Units, False, False, False)
                     End If
@@ -211,7 +211,7 @@ Partial Friend Class DBManage_Material_Form
                         ' In this case, you probably have user units specified.
                         ' Need to put then onto the ComboBox.
                         title = GetCustomDisplayUnit(10, dbPipe.WallThicknessUnits)
-                        .CMB_WallThicknessUnits.AFTListAdd(title, dbPipe.WallThicknessUnits, -1)
+                        .CMB_WallThicknessUnits.RENVEVIAListAdd(title, dbPipe.WallThicknessUnits, -1)
                         '' Now set this new value as current.
                         FoundUnits = CommonControls.Change_ComboBox_ListIndex(.CMB_WallThicknessUnits, dbPipe.WallThicknessUnits, False, False, False)
                     End If

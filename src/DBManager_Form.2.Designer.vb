@@ -24,7 +24,7 @@ Partial Class DBManager_Form
         Me.TAB_Databases = New RENVEVIATab()
         Me.TAB_ConnectToDatabase = New RENVEVIATabPage()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.BTN_AddRemove = New RENVEVIAButtonSplit()
+        Me.BTN_AddRemove = New AFTButtonSplit()
         Me.cmEditAvailableList = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.BTN_SetPipeMaterials = New System.Windows.Forms.Button()
         Me.LBL_AvailableDB = New System.Windows.Forms.Label()
@@ -97,7 +97,7 @@ Partial Class DBManager_Form
         Me.LBL_TargetItemsHeader = New System.Windows.Forms.Label()
         Me.cmSameAsParent = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mDatabaseSections = New System.Windows.Forms.ToolStripMenuItem()
-        Me.BTN_SameAsParent = New RENVEVIAButtonSplit()
+        Me.BTN_SameAsParent = New AFTButtonSplit()
         Me.mSeparator = New System.Windows.Forms.ToolStripSeparator()
         CType(Me.TAB_Databases, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TAB_Databases.SuspendLayout()
@@ -240,7 +240,7 @@ Partial Class DBManager_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(695, 481)
         Me.BTN_Help.Name = "BTN_Help"
@@ -255,7 +255,7 @@ Partial Class DBManager_Form
         Me.BTN_Close.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_Close.Image = My.Resources.Resources.aft16_close
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(591, 481)
         Me.BTN_Close.Name = "BTN_Close"
@@ -331,7 +331,7 @@ Partial Class DBManager_Form
         'BTN_AddRemove
         '
         Me.BTN_AddRemove.ContextMenuStrip = Me.cmEditAvailableList
-        Me.BTN_AddRemove.Image = My.Resources.Resources.renvevia16_table_edit
+        Me.BTN_AddRemove.Image = My.Resources.Resources.aft16_table_edit
         Me.BTN_AddRemove.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_AddRemove.Location = New System.Drawing.Point(464, 30)
         Me.BTN_AddRemove.Name = "BTN_AddRemove"
@@ -1265,7 +1265,7 @@ Partial Class DBManager_Form
         'BTN_SameAsParent
         '
         Me.BTN_SameAsParent.ContextMenuStrip = Me.cmSameAsParent
-        Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SameAsParent.Location = New System.Drawing.Point(10, 485)
         Me.BTN_SameAsParent.Name = "BTN_SameAsParent"

@@ -20,9 +20,9 @@ Partial Friend Class DBManager_Form
     Public WithEvents BTN_SelSource_All As System.Windows.Forms.Button
 	Public WithEvents BTN_SelSource_None As System.Windows.Forms.Button
 	Public WithEvents BTN_SelSource_Invert As System.Windows.Forms.Button
-	Public WithEvents CMB_SourceSection As AFTComboBox
+	Public WithEvents CMB_SourceSection As RENVEVIAComboBox
     Public WithEvents BTN_SelectSourceDB As System.Windows.Forms.Button
-	Public WithEvents LST_SourceDBItems As AFTCheckedListBox
+	Public WithEvents LST_SourceDBItems As RENVEVIACheckedListBox
     ''' <summary>
     ''' Windows Forms makes RadioButtons exclusive only among those sharing one parent container, so
     ''' these four must stay together to pick exactly one source type.
@@ -38,6 +38,6 @@ Partial Friend Class DBManager_Form
 	Public WithEvents LBL_SourceItemsHeader As System.Windows.Forms.Label
 	Public WithEvents LBL_SourceDBFileNameHeader As System.Windows.Forms.Label
 	Public WithEvents FRM_SourceDB As System.Windows.Forms.GroupBox
-	Public WithEvents TAB_EditDatabase As AFTTabPage
-	Public WithEvents TAB_Databases As AFTTab
+	Public WithEvents TAB_EditDatabase As RENVEVIATabPage
+	Public WithEvents TAB_Databases As RENVEVIATab
 End Class

@@ -382,10 +382,10 @@ Partial Friend Class DBManager_Form
             ' The upper bound of a For loop is evaluated once. Exit For after RemoveAt is
             ' required, or the loop would read past the shortened list. Only the first item with a
             ' matching Value is removed.
-            For Index = 0 To .AFTList.Count - 1
+            For Index = 0 To .RENVEVIAList.Count - 1
                 'this does not delete components from the costdb array. That is done above and from the treeview.
-                If LST_CostDatabases.AFTList.Item(Index).Value = DBIndex Then
-                    .AFTList.RemoveAt(Index)
+                If LST_CostDatabases.RENVEVIAList.Item(Index).Value = DBIndex Then
+                    .RENVEVIAList.RemoveAt(Index)
                     Exit For
                 End If
             Next

@@ -103,7 +103,7 @@ Partial Friend Class DBManager_Form
                     Next
                     ' The list value is the DatabaseObj index, which the selection handler reads
                     ' back as ActiveCostDBIndex.
-                    LST_CostDatabases.AFTListAdd(ComponentData.DatabaseObj(ComponentData.NumDatabases).Description, ComponentData.NumDatabases)
+                    LST_CostDatabases.RENVEVIAListAdd(ComponentData.DatabaseObj(ComponentData.NumDatabases).Description, ComponentData.NumDatabases)
 
                 Case DatabaseObject.dbCategoryEnum.dbCategorySub_InputSelary
                     Select Case .DBSourceType
@@ -244,7 +244,7 @@ Partial Friend Class DBManager_Form
 
             EnableCostDBInfoFields(True)
 
-            ActiveCostDBIndex = LST_CostDatabases.AFTListSelectedValue()
+            ActiveCostDBIndex = LST_CostDatabases.RENVEVIAListSelectedValue()
             LoadUserCostMultipliers(ActiveCostDBIndex)
         End If
 
@@ -552,11 +552,11 @@ Partial Friend Class DBManager_Form
             ' This reselects the section that was just changed. If that section no longer exists,
             ' for example because its last item was deleted, the first section is selected
             ' instead.
-            TargetItemNum = CMB_TargetSection.AFTListGetIndex(SectionID)
+            TargetItemNum = CMB_TargetSection.RENVEVIAListGetIndex(SectionID)
             If TargetItemNum >= 0 Then
                 CMB_TargetSection.SelectedIndex = TargetItemNum
             Else
-                If CMB_TargetSection.AFTList.Count > 0 Then CMB_TargetSection.SelectedIndex = 0
+                If CMB_TargetSection.RENVEVIAList.Count > 0 Then CMB_TargetSection.SelectedIndex = 0
             End If
         End If
 
@@ -625,7 +625,7 @@ Partial Friend Class DBManager_Form
                 SwitchFlag = False
                 ' Selecting index 0 and calling the handler directly loads the items of the first
                 ' section. For an empty combo, nothing is loaded.
-                If CMB_SourceSection.AFTList.Count > 0 Then
+                If CMB_SourceSection.RENVEVIAList.Count > 0 Then
                     CMB_SourceSection.SelectedIndex = 0
                     Call CMB_SourceSection_SelectedIndexChanged(CMB_SourceSection, New System.EventArgs())
                 End If
@@ -649,7 +649,7 @@ Partial Friend Class DBManager_Form
                 SwitchFlag = True
                 Call TempSourceDBObj.FillDBSections_Combo(CMB_SourceSection, -1, "", True)
                 SwitchFlag = False
-                If CMB_SourceSection.AFTList.Count > 0 Then
+                If CMB_SourceSection.RENVEVIAList.Count > 0 Then
                     CMB_SourceSection.SelectedIndex = 0
                     Call CMB_SourceSection_SelectedIndexChanged(CMB_SourceSection, New System.EventArgs())
                 End If
@@ -714,7 +714,7 @@ Partial Friend Class DBManager_Form
             SwitchFlag = True
             Call TempTargetDBObj.FillDBSections_Combo(CMB_TargetSection, -1, "", True)
             SwitchFlag = False
-            If CMB_TargetSection.AFTList.Count > 0 Then
+            If CMB_TargetSection.RENVEVIAList.Count > 0 Then
                 CMB_TargetSection.SelectedIndex = 0
                 Call CMB_TargetSection_SelectedIndexChanged(CMB_TargetSection, New System.EventArgs())
             End If

@@ -285,8 +285,8 @@ Partial Friend Class DBManager_Form
 			.Text = "Delete Items"
 			.LBL_Question.Text = "Are you sure you want to delete these items?"
 			With LST_TargetDBItems
-				For i = 0 To .AFTList.Count - 1
-					If .GetItemChecked(i) Then user.LST_Info.AFTListAdd(.AFTList(i).Name)
+				For i = 0 To .RENVEVIAList.Count - 1
+					If .GetItemChecked(i) Then user.LST_Info.RENVEVIAListAdd(.RENVEVIAList(i).Name)
 				Next i
 			End With 'LST_TargetDBItems
 			.ShowOKCancel()
@@ -295,7 +295,7 @@ Partial Friend Class DBManager_Form
 		' Any result other than OK cancels the delete.
 		If user.DialogResult <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 		fname = LBL_TargetDBFileName.Text
-		SectionID = CMB_TargetSection.AFTListSelectedValue()
+		SectionID = CMB_TargetSection.RENVEVIAListSelectedValue()
 		Call ChangeDBSectionItems(dbmChangeMode.dbmDeleteItems, fname, SectionID)
 		
 		' Results will be cleared on close.
@@ -378,7 +378,7 @@ Partial Friend Class DBManager_Form
 				SwitchFlag = True
 				Call TempSourceDBObj.FillDBSections_Combo(CMB_SourceSection, -1, "", True)
 				SwitchFlag = False
-				If CMB_SourceSection.AFTList.Count > 0 Then
+				If CMB_SourceSection.RENVEVIAList.Count > 0 Then
 					CMB_SourceSection.SelectedIndex = 0
 					Call CMB_SourceSection_SelectedIndexChanged(CMB_SourceSection, New System.EventArgs())
 				End If
@@ -609,7 +609,7 @@ Partial Friend Class DBManager_Form
 		
 		With CMB_TargetSection
 			' Nothing is deleted when no section is selected.
-			If .AFTList.Count = 0 Or .SelectedIndex < 0 Then Exit Sub
+			If .RENVEVIAList.Count = 0 Or .SelectedIndex < 0 Then Exit Sub
 		End With 'CMB_TargetSection
 		
 		sb.AppendLine("Are you sure you want to delete the following section?")
@@ -618,7 +618,7 @@ Partial Friend Class DBManager_Form
 		Response = ShowMessage(sb.ToString, MsgBoxStyle.YesNo, MsgBoxStyle.Exclamation, Me, , MessageBoxDefaultButton.Button2)
 		If Response = System.Windows.Forms.DialogResult.Yes Then
 			fname = LBL_TargetDBFileName.Text
-			SectionID = CMB_TargetSection.AFTListSelectedValue()
+			SectionID = CMB_TargetSection.RENVEVIAListSelectedValue()
 			Call ChangeDBSectionItems(dbmChangeMode.dbmDeleteAllSectionItems, fname, SectionID)
 			
 			DataChangedFlag = True

@@ -441,7 +441,7 @@ Partial Friend Class DBManager_Form
 		Dim SourceSectionNum As Integer
 
 		TargetDB = LBL_TargetDBFileName.Text
-		SourceSectionNum = CMB_SourceSection.AFTListSelectedValue
+		SourceSectionNum = CMB_SourceSection.RENVEVIAListSelectedValue
 
 		' Filenames are compared case-insensitively, so one file reached through different casing
 		' is still treated as the same database.
@@ -466,7 +466,7 @@ Partial Friend Class DBManager_Form
 		Dim S As String
 
 		TargetDB = LBL_TargetDBFileName.Text
-		SourceSectionNum = CMB_SourceSection.AFTListSelectedValue
+		SourceSectionNum = CMB_SourceSection.RENVEVIAListSelectedValue
 
 		If CommonStrings.ToUpperAFT(Me.LBL_SourceDBFileName.Text) = CommonStrings.ToUpperAFT(Me.LBL_TargetDBFileName.Text) Then
 			S = "The source and target databases are the same."
@@ -488,13 +488,13 @@ Partial Friend Class DBManager_Form
 		CMB_SourceSection.SelectedIndex = -1
 		SwitchFlag = False
 
-		N = CMB_SourceSection.AFTListGetIndex(SourceSectionNum)
+		N = CMB_SourceSection.RENVEVIAListGetIndex(SourceSectionNum)
 
 		' The same section is reselected if it still exists, otherwise the first one. If no
 		' section is left, an empty bind clears the item list.
 		If N >= 0 Then
 			CMB_SourceSection.SelectedIndex = N
-		ElseIf CMB_SourceSection.AFTList.Count > 0 Then
+		ElseIf CMB_SourceSection.RENVEVIAList.Count > 0 Then
 			CMB_SourceSection.SelectedIndex = 0
 		Else
 			LST_SourceDBItems.BindStart()

@@ -23,8 +23,8 @@ Partial Friend Class DBManager_Form
     Friend WithEvents Panel2 As Panel
     Friend WithEvents Panel3 As Panel
     Friend WithEvents Panel4 As Panel
-    Friend WithEvents BTN_AddRemove As RENVEVIAButtonSplit
-    Friend WithEvents BTN_SameAsParent As RENVEVIAButtonSplit
+    Friend WithEvents BTN_AddRemove As AFTButtonSplit
+    Friend WithEvents BTN_SameAsParent As AFTButtonSplit
     Friend WithEvents mSeparator As ToolStripSeparator
 
     'General Variables

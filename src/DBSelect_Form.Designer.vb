@@ -20,7 +20,7 @@ Partial Friend Class DBSelect_Form
 	Public WithEvents BTN_Select As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
-	Public WithEvents LST_Databases As AFTListBox
+	Public WithEvents LST_Databases As RENVEVIAListBox
 	Public WithEvents LBL_Information As System.Windows.Forms.Label
 	Public WithEvents LBL_Filename As System.Windows.Forms.Label
 	Public WithEvents LBL_Heading As System.Windows.Forms.Label
@@ -35,7 +35,7 @@ Partial Friend Class DBSelect_Form
 		Me.BTN_Select = New System.Windows.Forms.Button()
 		Me.BTN_Cancel = New System.Windows.Forms.Button()
 		Me.BTN_Help = New System.Windows.Forms.Button()
-		Me.LST_Databases = New AFTListBox()
+		Me.LST_Databases = New RENVEVIAListBox()
 		Me.LBL_Information = New System.Windows.Forms.Label()
 		Me.LBL_Filename = New System.Windows.Forms.Label()
 		Me.LBL_Heading = New System.Windows.Forms.Label()

@@ -61,7 +61,7 @@ Friend Class DBSelect_Form
 				DBLibFile(NumDBs) = LocalDBLibFile(DBnumber)
 				DBIsPipeMaterial(NumDBs) = LocalDBIsPipeMaterial(DBnumber)
 				With LST_Databases
-					.AFTListAdd(DBDescription(NumDBs), NumDBs)
+					.RENVEVIAListAdd(DBDescription(NumDBs), NumDBs)
 				End With
 			End If
 		Next DBnumber
@@ -99,7 +99,7 @@ Friend Class DBSelect_Form
 		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 		With LST_Databases
 			' AFTListSelectedValue is the 1-based array index that was passed to AFTListAdd.
-			SelectedDBFilename = DBFilename(LST_Databases.AFTListSelectedValue)
+			SelectedDBFilename = DBFilename(LST_Databases.RENVEVIAListSelectedValue)
 		End With
 	End Sub
 
@@ -142,7 +142,7 @@ Friend Class DBSelect_Form
 			' SelectedIndex is -1 when nothing is selected. The filename label then keeps its
 			' previous text.
 			If LST_Databases.SelectedIndex >= 0 Then
-				LBL_Filename.Text = "Filename: " & TrimFileName(DBFilename(LST_Databases.AFTListSelectedValue), 80)
+				LBL_Filename.Text = "Filename: " & TrimFileName(DBFilename(LST_Databases.RENVEVIAListSelectedValue), 80)
 			End If
 		End With
 		BTN_Select.Enabled = LST_Databases.SelectedIndex >= 0
@@ -174,7 +174,7 @@ Friend Class DBSelect_Form
 			.BindStart()
 			' Entries are added from index 1 to NumDBs, matching the 1-based arrays.
 			For index As Integer = 1 To NumDBs
-				.AFTListAdd(DBDescription(index), index)
+				.RENVEVIAListAdd(DBDescription(index), index)
 			Next index
 			.BindEnd()
 		End With

@@ -53,7 +53,7 @@ Partial Class DBShowContent_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(386, 387)
         Me.BTN_Help.Name = "BTN_Help"
@@ -123,7 +123,7 @@ Partial Class DBShowContent_Form
         Me.BTN_Print.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Print.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Print.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Print.Image = My.Resources.Resources.renvevia16_Print
+        Me.BTN_Print.Image = My.Resources.Resources.aft16_Print
         Me.BTN_Print.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Print.Location = New System.Drawing.Point(282, 387)
         Me.BTN_Print.Name = "BTN_Print"
@@ -139,7 +139,7 @@ Partial Class DBShowContent_Form
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_Close.Image = My.Resources.Resources.aft16_close
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(186, 387)
         Me.BTN_Close.Name = "BTN_Close"

@@ -18,12 +18,12 @@ Partial Class DBVerify_Form
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents CMB_SetAllChanged As AFTComboBox
+	Public WithEvents CMB_SetAllChanged As RENVEVIAComboBox
 	Public WithEvents BTN_SetAllChanged As System.Windows.Forms.Button
 	Public WithEvents LBL_SetAllChanged As System.Windows.Forms.Label
 	Public WithEvents FRM_SetAllChanged As System.Windows.Forms.GroupBox
 	Public WithEvents BTN_SetAllNotFound As System.Windows.Forms.Button
-	Public WithEvents CMB_SetAllNotFound As AFTComboBox
+	Public WithEvents CMB_SetAllNotFound As RENVEVIAComboBox
 	Public WithEvents LBL_SetAllNotFound As System.Windows.Forms.Label
 	Public WithEvents FRM_SetAllNoFound As System.Windows.Forms.GroupBox
 	'NOTE: The following procedure is required by the Windows Form Designer
@@ -38,12 +38,12 @@ Partial Class DBVerify_Form
 		Me.components = New System.ComponentModel.Container()
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
 		Me.FRM_SetAllChanged = New System.Windows.Forms.GroupBox
-		Me.CMB_SetAllChanged = New AFTComboBox
+		Me.CMB_SetAllChanged = New RENVEVIAComboBox
 		Me.BTN_SetAllChanged = New System.Windows.Forms.Button
 		Me.LBL_SetAllChanged = New System.Windows.Forms.Label
 		Me.FRM_SetAllNoFound = New System.Windows.Forms.GroupBox
 		Me.BTN_SetAllNotFound = New System.Windows.Forms.Button
-		Me.CMB_SetAllNotFound = New AFTComboBox
+		Me.CMB_SetAllNotFound = New RENVEVIAComboBox
 		Me.LBL_SetAllNotFound = New System.Windows.Forms.Label
 		Me.BTN_OK = New System.Windows.Forms.Button
 		Me.BTN_Cancel = New System.Windows.Forms.Button

@@ -176,20 +176,20 @@ Friend Class DBVerify_Form
     Private Sub LoadSetAllCombos()
         With CMB_SetAllNotFound
             .BindStart()
-            .AFTListAdd(GetActionText(ActionEnum.actionAddToDatabase), 3)
-            .AFTListAdd(GetActionText(ActionEnum.actionDisconnect), 0)
-            .AFTListAdd(GetActionText(ActionEnum.actionKeepName), 1)
+            .RENVEVIAListAdd(GetActionText(ActionEnum.actionAddToDatabase), 3)
+            .RENVEVIAListAdd(GetActionText(ActionEnum.actionDisconnect), 0)
+            .RENVEVIAListAdd(GetActionText(ActionEnum.actionKeepName), 1)
             .BindEnd()
             ' Item 2 is Keep Name, the same default as the rows.
-            .SelectedItem = .AFTList(2)
+            .SelectedItem = .RENVEVIAList(2)
         End With
 
         With CMB_SetAllChanged
             .BindStart()
-            .AFTListAdd(GetActionText(ActionEnum.actionUpdateJct), 2)
-            .AFTListAdd(GetActionText(ActionEnum.actionDisconnect), 0)
+            .RENVEVIAListAdd(GetActionText(ActionEnum.actionUpdateJct), 2)
+            .RENVEVIAListAdd(GetActionText(ActionEnum.actionDisconnect), 0)
             .BindEnd()
-            .SelectedItem = .AFTList(0)
+            .SelectedItem = .RENVEVIAList(0)
         End With
 
     End Sub

@@ -543,7 +543,7 @@ Friend Class DatabaseObject
     ''' is only Visual Report Preferences; 2 lists Junction/Component Costs through the last
     ''' section. Any other value adds nothing.
     ''' </summary>
-    Friend Sub FillDBSections_List(ByRef LocalList As AFTListBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
+    Friend Sub FillDBSections_List(ByRef LocalList As RENVEVIAListBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
         'Flag -3 loads all database, -2 and -1 load existing sections
         '-2 - from current window, -1 - from File, 0 - not connected only, 1 - connected or not connected, 2 - connected or 3 - connected or not connected
         'LocalList contains the listbox reference 
@@ -580,7 +580,7 @@ Friend Class DatabaseObject
             For DBSection = 1 To dbFieldTypes.dbFieldLastField
                 If Flag = -2 Then
                     If mvarFields(DBSection) >= 0 And Not DBSection = dbFieldTypes.dbFieldScaleTables Then
-                        .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                     End If
                 ElseIf Flag = -1 Then
                     Section = GetDBSectionHeader(DBSection)
@@ -599,9 +599,9 @@ Friend Class DatabaseObject
                                     ' valued JctTypeListStartVal plus the type number. Otherwise a
                                     ' single Components entry is added at the first type found.
                                     If ShowComponentTypes Then
-                                        .AFTListAdd(GetDBListNames(DBSection) & " - " & AllJctTypeObj.GetCustomHeader(FluidNum), JctTypeListStartVal + FluidNum)
+                                        .RENVEVIAListAdd(GetDBListNames(DBSection) & " - " & AllJctTypeObj.GetCustomHeader(FluidNum), JctTypeListStartVal + FluidNum)
                                     Else
-                                        .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                                        .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                                         Exit For
                                     End If
                                 End If
@@ -610,7 +610,7 @@ Friend Class DatabaseObject
                     Else
                         FindHeading(FileNum, Section, TotalNum, False, False)
                         If TotalNum = 0 Then
-                            .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                            .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                         End If
                     End If
 
@@ -618,10 +618,10 @@ Friend Class DatabaseObject
                 Else
                     If (Flag = 0 Or Flag = 1) And DBSection <= NumUserCostMult Then
                         If Flag = 1 And DBSection <= dbFieldTypes.dbFieldModelDataPref Then
-                        Else : .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        Else : .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                         End If
                     ElseIf Flag = 2 And DBSection >= dbFieldTypes.dbFieldComponentCost Then
-                        .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                     End If
                 End If
             Next
@@ -634,7 +634,7 @@ Friend Class DatabaseObject
     ''' <summary>
     ''' Same rules as the AFTListBox overload, for a checked list box.
     ''' </summary>
-    Friend Sub FillDBSections_List(ByRef LocalList As AFTCheckedListBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
+    Friend Sub FillDBSections_List(ByRef LocalList As RENVEVIACheckedListBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
         'Flag -3 loads all database, -2 and -1 load existing sections
         '-2 - from current window, -1 - from File, 0 - not connected only, 1 - connected or not connected, 2 - connected or 3 - connected or not connected
         'LocalList contains the listbox reference 
@@ -669,7 +669,7 @@ Friend Class DatabaseObject
             For DBSection = 1 To dbFieldTypes.dbFieldLastField
                 If Flag = -2 Then
                     If mvarFields(DBSection) >= 0 And Not DBSection = dbFieldTypes.dbFieldScaleTables Then
-                        .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                     End If
 
                 ElseIf Flag = -1 Then
@@ -684,9 +684,9 @@ Friend Class DatabaseObject
                                 FindHeading(FileNum, CusHead, TotalNum, False, False)
                                 If TotalNum = 0 Then
                                     If ShowComponentTypes Then
-                                        .AFTListAdd(GetDBListNames(DBSection) & " - " & AllJctTypeObj.GetCustomHeader(FluidNum), JctTypeListStartVal + FluidNum)
+                                        .RENVEVIAListAdd(GetDBListNames(DBSection) & " - " & AllJctTypeObj.GetCustomHeader(FluidNum), JctTypeListStartVal + FluidNum)
                                     Else
-                                        .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                                        .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                                         Exit For
                                     End If
                                 End If
@@ -695,7 +695,7 @@ Friend Class DatabaseObject
                     Else
                         FindHeading(FileNum, Section, TotalNum, False, False)
                         If TotalNum = 0 Then
-                            .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                            .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                         End If
                     End If
 
@@ -703,10 +703,10 @@ Friend Class DatabaseObject
                 Else
                     If (Flag = 0 Or Flag = 1) And DBSection <= NumUserCostMult Then
                         If Flag = 1 And DBSection <= dbFieldTypes.dbFieldModelDataPref Then
-                        Else : .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        Else : .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                         End If
                     ElseIf Flag = 2 And DBSection >= dbFieldTypes.dbFieldComponentCost Then
-                        .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                     End If
                 End If
             Next
@@ -720,7 +720,7 @@ Friend Class DatabaseObject
     ''' Same rules as the list overloads, except that Flag 1 skips only up to Unit Preferences, so
     ''' it lists Model Data and Visual Report Preferences.
     ''' </summary>
-    Friend Sub FillDBSections_Combo(ByRef LocalCombo As AFTComboBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
+    Friend Sub FillDBSections_Combo(ByRef LocalCombo As RENVEVIAComboBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
         'Flag -3 loads all database, -2 and -1 load existing sections
         '-2 - from current window, -1 - from File, 0 - not connected only, 1 - connected or not connected, 2 - connected or 3 - connected or not connected
         'LocalList contains the listbox reference 
@@ -756,7 +756,7 @@ Friend Class DatabaseObject
 
                 If Flag = -2 Then
                     If mvarFields(DBSection) >= 0 And Not DBSection = dbFieldTypes.dbFieldScaleTables Then
-                        .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                     End If
 
                 ElseIf Flag = -1 Then
@@ -770,9 +770,9 @@ Friend Class DatabaseObject
                                 FindHeading(FileNum, CusHead, TotalNum, False, False)
                                 If TotalNum = 0 Then
                                     If ShowComponentTypes Then
-                                        .AFTListAdd(GetDBListNames(DBSection) & " - " & AllJctTypeObj.GetCustomHeader(FluidNum), JctTypeListStartVal + FluidNum)
+                                        .RENVEVIAListAdd(GetDBListNames(DBSection) & " - " & AllJctTypeObj.GetCustomHeader(FluidNum), JctTypeListStartVal + FluidNum)
                                     Else
-                                        .AFTListAdd(GetDBListNames(DBSection), 1) '1 here makes this component filled and allows subsequent filling
+                                        .RENVEVIAListAdd(GetDBListNames(DBSection), 1) '1 here makes this component filled and allows subsequent filling
                                         Exit For
                                     End If
                                 End If
@@ -781,7 +781,7 @@ Friend Class DatabaseObject
                     Else
                         FindHeading(FileNum, Section, TotalNum, False, False)
                         If TotalNum = 0 Then
-                            .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                            .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                         End If
                     End If
 
@@ -789,10 +789,10 @@ Friend Class DatabaseObject
                 Else
                     If (Flag = 0 Or Flag = 1) And DBSection <= NumUserCostMult Then
                         If Flag = 1 And DBSection <= dbFieldTypes.dbFieldUnitPref Then
-                        Else : .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        Else : .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                         End If
                     ElseIf Flag = 2 And DBSection >= dbFieldTypes.dbFieldComponentCost Then
-                        .AFTListAdd(GetDBListNames(DBSection), DBSection)
+                        .RENVEVIAListAdd(GetDBListNames(DBSection), DBSection)
                     End If
                 End If
 
@@ -1089,15 +1089,15 @@ Friend Class DatabaseObject
     ''' Each item's Value is used as a section index. The item is checked when its pending status is
     ''' connected or inactive.
     ''' </summary>
-    Friend Sub SelectDBSections(ByRef LocalListBox As AFTCheckedListBox)
+    Friend Sub SelectDBSections(ByRef LocalListBox As RENVEVIACheckedListBox)
         If EXE_Mode Then On Error Resume Next
 
         Dim FieldNum As Integer
         Dim ItemIndex As Integer
 
         With LocalListBox
-            For ItemIndex = 0 To .AFTList.Count - 1
-                FieldNum = LocalListBox.AFTList(ItemIndex).Value
+            For ItemIndex = 0 To .RENVEVIAList.Count - 1
+                FieldNum = LocalListBox.RENVEVIAList(ItemIndex).Value
                 If mvarTempFields(FieldNum) > 0 Then
                     .SetItemChecked(ItemIndex, True)
                 Else

@@ -347,11 +347,11 @@ Class DeadEnd
 		JctTypeMDParamIsSelected = MDParamIndex(iMDParam) > 0
 	End Function
 	
-	Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+	Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
 		With LocalList
 			Dim iItem As Integer
-			For iItem = 0 To .AFTList.Count() - 1
-				.SetItemChecked(iItem, JctTypeMDParamIsSelected(LocalList.AFTList.Item(iItem).Value))
+			For iItem = 0 To .RENVEVIAList.Count() - 1
+				.SetItemChecked(iItem, JctTypeMDParamIsSelected(LocalList.RENVEVIAList.Item(iItem).Value))
 			Next
 		End With
 	End Sub

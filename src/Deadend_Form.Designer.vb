@@ -17,10 +17,10 @@ Partial Class Deadend_Form
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents CMB_SameAs As AFTComboBox
-	Public WithEvents CMB_CustomList As AFTComboBox
+	Public WithEvents CMB_SameAs As RENVEVIAComboBox
+	Public WithEvents CMB_CustomList As RENVEVIAComboBox
 	Public WithEvents BTN_Jump As System.Windows.Forms.Button
-	Public WithEvents CMB_Name As AFTComboBox
+	Public WithEvents CMB_Name As RENVEVIAComboBox
 	Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
 	Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
 	Public WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
@@ -46,14 +46,14 @@ Partial Class Deadend_Form
 	Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
 	Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-	Public WithEvents CMB_IconSize As AFTComboBox
+	Public WithEvents CMB_IconSize As RENVEVIAComboBox
 	Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
 	Public WithEvents LBL_IconSize As System.Windows.Forms.Label
 	Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
 	Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
 	Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Optional As AFTTabPage
-	Public WithEvents LST_CostsInfo As AFTListBox
+	Public WithEvents TAB_Optional As RENVEVIATabPage
+	Public WithEvents LST_CostsInfo As RENVEVIAListBox
 	Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
 	Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
@@ -61,16 +61,16 @@ Partial Class Deadend_Form
 	Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
 	Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Sizing As AFTTabPage
+	Public WithEvents TAB_Sizing As RENVEVIATabPage
 	Public WithEvents BTN_ClearText As System.Windows.Forms.Button
 	Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
 	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Notes As AFTTabPage
-	Public WithEvents LST_Undefined As AFTListBox
+	Public WithEvents TAB_Notes As RENVEVIATabPage
+	Public WithEvents LST_Undefined As RENVEVIAListBox
 	Public WithEvents LBL_Undefined As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Status As AFTTabPage
-	Public WithEvents TAB_Specs As AFTTab
+	Public WithEvents TAB_Status As RENVEVIATabPage
+	Public WithEvents TAB_Specs As RENVEVIATab
 	Public WithEvents LBL_SameAs As System.Windows.Forms.Label
 	Public WithEvents LBL_CustomList As System.Windows.Forms.Label
 	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
@@ -83,10 +83,10 @@ Partial Class Deadend_Form
 	Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container()
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-		Me.CMB_SameAs = New AFTComboBox()
-		Me.CMB_CustomList = New AFTComboBox()
+		Me.CMB_SameAs = New RENVEVIAComboBox()
+		Me.CMB_CustomList = New RENVEVIAComboBox()
 		Me.BTN_Jump = New System.Windows.Forms.Button()
-		Me.CMB_Name = New AFTComboBox()
+		Me.CMB_Name = New RENVEVIAComboBox()
 		Me.FRM_Pipes = New System.Windows.Forms.GroupBox()
 		Me.LBL_UpstreamPipe = New System.Windows.Forms.Label()
 		Me.LBL_DownstreamPipe = New System.Windows.Forms.Label()
@@ -99,8 +99,8 @@ Partial Class Deadend_Form
 		Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
 		Me.CMB_ElevationUnits = New SelteVel()
 		Me.TXT_Elevation = New System.Windows.Forms.TextBox()
-		Me.TAB_Specs = New AFTTab()
-		Me.TAB_Optional = New AFTTabPage()
+		Me.TAB_Specs = New RENVEVIATab()
+		Me.TAB_Optional = New RENVEVIATabPage()
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
 		Me.LBL_LayersInfoHelp = New System.Windows.Forms.LinkLabel()
 		Me.FRM_Display = New System.Windows.Forms.GroupBox()
@@ -117,34 +117,34 @@ Partial Class Deadend_Form
 		Me.LBL_InitialTemperature = New System.Windows.Forms.Label()
 		Me.FRM_Icon = New System.Windows.Forms.GroupBox()
 		Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox()
-		Me.CMB_IconSize = New AFTComboBox()
+		Me.CMB_IconSize = New RENVEVIAComboBox()
 		Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
 		Me.LBL_IconSize = New System.Windows.Forms.Label()
 		Me.IMG_Icon = New System.Windows.Forms.PictureBox()
-		Me.TAB_DesignAlerts = New AFTTabPage()
+		Me.TAB_DesignAlerts = New RENVEVIATabPage()
 		Me._FRM_DesignAlerts = New System.Windows.Forms.Panel()
 		Me.Label3 = New System.Windows.Forms.Label()
 		Me.BTN_DAInvert = New System.Windows.Forms.Button()
 		Me.BTN_DAAll = New System.Windows.Forms.Button()
 		Me.BTN_DANone = New System.Windows.Forms.Button()
 		Me.BTN_DAManager = New System.Windows.Forms.Button()
-		Me.LST_DesignAlerts = New AFTCheckedListBox()
-		Me.TAB_Sizing = New AFTTabPage()
+		Me.LST_DesignAlerts = New RENVEVIACheckedListBox()
+		Me.TAB_Sizing = New RENVEVIATabPage()
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
-		Me.LST_CostsInfo = New AFTListBox()
+		Me.LST_CostsInfo = New RENVEVIAListBox()
 		Me.BTN_SetJctCost = New System.Windows.Forms.Button()
 		Me.FRM_Sizing = New System.Windows.Forms.GroupBox()
 		Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton()
 		Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton()
 		Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton()
 		Me.LBL_CostDBDesc = New System.Windows.Forms.Label()
-		Me.TAB_Notes = New AFTTabPage()
+		Me.TAB_Notes = New RENVEVIATabPage()
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel()
 		Me.BTN_ClearText = New System.Windows.Forms.Button()
 		Me.TXT_Notes = New System.Windows.Forms.TextBox()
-		Me.TAB_Status = New AFTTabPage()
+		Me.TAB_Status = New RENVEVIATabPage()
 		Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
-		Me.LST_Undefined = New AFTListBox()
+		Me.LST_Undefined = New RENVEVIAListBox()
 		Me.LBL_Undefined = New System.Windows.Forms.Label()
 		Me.LBL_SameAs = New System.Windows.Forms.Label()
 		Me.LBL_CustomList = New System.Windows.Forms.Label()
@@ -1163,14 +1163,14 @@ Partial Class Deadend_Form
 		Me.PerformLayout()
 
 	End Sub
-	Friend WithEvents TAB_DesignAlerts As AFTTabPage
+	Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
 	Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
 	Public WithEvents Label3 As System.Windows.Forms.Label
 	Public WithEvents BTN_DAInvert As System.Windows.Forms.Button
 	Public WithEvents BTN_DAAll As System.Windows.Forms.Button
 	Public WithEvents BTN_DANone As System.Windows.Forms.Button
 	Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-	Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+	Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
 	Friend WithEvents LBL_LayersInfoHelp As System.Windows.Forms.LinkLabel
 	Friend WithEvents TTP_InputInvalid As ToolTip
 #End Region

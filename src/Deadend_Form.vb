@@ -69,12 +69,12 @@ Friend Class Deadend_Form
             JumpToJctIndex = value
         End Set
     End Property
-    Public ReadOnly Property cCMB_CustomList As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_CustomList
         Get
             cCMB_CustomList = CMB_CustomList
         End Get
     End Property
-    Public ReadOnly Property cCMB_Name As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -140,7 +140,7 @@ Friend Class Deadend_Form
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_IconSize As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
@@ -180,7 +180,7 @@ Friend Class Deadend_Form
             cLBL_InitialTemperature = LBL_InitialTemperature
         End Get
     End Property
-    Public ReadOnly Property cTab_Specs As AFTTabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
         Get
             cTab_Specs = TAB_Notes
         End Get
@@ -260,9 +260,9 @@ Friend Class Deadend_Form
             cOPT_SpecialCondition_Alt3 = Nothing
         End Get
     End Property
-    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_BaseAreaType
         Get
-            cCMB_BaseAreaType = New AFTComboBox
+            cCMB_BaseAreaType = New RENVEVIAComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_UserBaseArea() As TextBox Implements Junction_Mod.iCommonJunctionForm.cTXT_UserBaseArea
@@ -329,7 +329,7 @@ Friend Class Deadend_Form
             Else
                 Me.TAB_Sizing.TabVisible = False
             End If
-            SetTabStopsInAFTListBox(Me.LST_CostsInfo, New Integer() {50}) 'TAB list controls with simple text values of elevation
+            SetTabStopsInRENVEVIAListBox(Me.LST_CostsInfo, New Integer() {50}) 'TAB list controls with simple text values of elevation
             ' A complexity level of 100 or more hides alerts, sizing and temperature, and moves
             ' the pressure controls down 5 pixels. The frame height is copied from FRM_Display
             ' (72) before FRM_Icon is placed 7 below it: 8 + 72 + 7 = 87.
@@ -726,7 +726,7 @@ Friend Class Deadend_Form
         ' change together.
         Dim ScenJctIndex As Integer = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If ScenJctIndex > 0 Then
-            Me.CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ScenJctIndex)
+            Me.CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ScenJctIndex)
             Me.CMB_SameAs.SelectedIndex = -1
         End If
         Call Load_DeadEndData()
@@ -805,7 +805,7 @@ Friend Class Deadend_Form
         End With
     End Sub
     Private Sub CheckDesignAlertsOnTab()
-        Dim SavedTab As AFTTabPage : SavedTab = Me.TAB_DesignAlerts
+        Dim SavedTab As RENVEVIATabPage : SavedTab = Me.TAB_DesignAlerts
         SavedTab.Text = Me.TAB_DesignAlerts.Text.Trim
         If Me.LST_DesignAlerts.CheckedItems.Count > 0 Then
             ' Image 3 on the tab marks that at least one alert is ticked, and -1 clears it.
@@ -950,10 +950,10 @@ Friend Class Deadend_Form
         ' The parent entry is taken only at index 0 with its exact text. Its value is the scenario
         ' parent index, and it is copied with tag 0.
         If SelectedText = "Parent Junction Data" And Me.CMB_SameAs.SelectedIndex = 0 Then
-            OtherIndex = Me.CMB_SameAs.AFTListSelectedValue
+            OtherIndex = Me.CMB_SameAs.RENVEVIAListSelectedValue
             Call CopyOtherJct(OtherIndex, 0, True)
         Else
-            OtherIndex = Me.CMB_SameAs.AFTListSelectedValue
+            OtherIndex = Me.CMB_SameAs.RENVEVIAListSelectedValue
             OtherTag = JctObj(OtherIndex).Number
             ' Copying a junction onto itself is ignored.
             If OtherIndex = CurrentJctIndex Then Exit Sub

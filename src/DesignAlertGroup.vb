@@ -73,7 +73,7 @@ Friend Class DesignAlertGroup
         End Try
     End Function
     '---------------------------------------------------------------------------------------------------
-    Friend Sub FillDAParamListBox(ByRef LocalListBox As AFTListBox, ByVal DAIndex As Integer)
+    Friend Sub FillDAParamListBox(ByRef LocalListBox As RENVEVIAListBox, ByVal DAIndex As Integer)
         Try
             If (DAIndex > NumDesignAlertParams) Then
                 Exit Sub
@@ -95,7 +95,7 @@ Friend Class DesignAlertGroup
             For i = StartIndex To StopIndex
                 ListStr = DesignAlertParam(i).GetDisplayString()
                 With LocalListBox
-                    .AFTListAdd(ListStr, i)
+                    .RENVEVIAListAdd(ListStr, i)
                 End With
             Next i
             LocalListBox.BindEnd()

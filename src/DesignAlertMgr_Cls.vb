@@ -102,9 +102,9 @@ Friend Class DesignAlertMgr_Cls
 
         ' Both names pass through ToUpperRENVEVIA before they are compared. The first matching
         ' index wins.
-        s = ToUpperRENVEVIA(LocalDAName)
+        s = ToUpperAFT(LocalDAName)
         For i = 1 To NumDesignAlertSets
-            If ToUpperRENVEVIA(DesignAlertSet(i).DASetName) = s Then
+            If ToUpperAFT(DesignAlertSet(i).DASetName) = s Then
                 Return i
             End If
         Next i
@@ -687,12 +687,12 @@ Friend Class DesignAlertMgr_Cls
     Friend Sub FillDesignAlertCheckedList(ByRef LocalCheckedList As RENVEVIACheckedListBox, ByRef ObjType As Integer, Optional ByVal ShowCommonJctItemsAlso As Boolean = False)
         Dim TempStr As String
         Dim RI As Integer
-        Dim TempListItem As RENVEVIAListItem
+        Dim TempListItem As AFTListItem
 
         LocalCheckedList.BindStart()
         For RI = 1 To NumDesignAlertSets
             If ObjType = -2 Or ObjType = DesignAlertSet(RI).DASetObjType Or (ShowCommonJctItemsAlso And DesignAlertSet(RI).DASetObjType = objtypesEnum.objtypeJct) Then
-                TempListItem = New RENVEVIAListItem
+                TempListItem = New AFTListItem
                 TempStr = DesignAlertSet(RI).DASetName
                 If DesignAlertSet(RI).NumDesignAlertParams = 1 Then
                     TempStr = TempStr & " (" & DesignAlertSet(RI).DesignAlertParam(1).GetDisplayString & ")"

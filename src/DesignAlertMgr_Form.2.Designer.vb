@@ -3,18 +3,18 @@ Partial Class DesignAlertMgr_Form
 
     Friend WithEvents FRM_ExistingDAs As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_EditDA As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_AvailableDA As CodeBase.AFTComboBox
+    Public WithEvents CMB_AvailableDA As CodeBase.RENVEVIAComboBox
     Public WithEvents TXT_DAValue As System.Windows.Forms.TextBox
     Public WithEvents CMB_DAUnits As CodeBase.SelteVel
     Friend WithEvents LBL_Name As System.Windows.Forms.Label
-    Public WithEvents CMB_DAObjectType As CodeBase.AFTComboBox
+    Public WithEvents CMB_DAObjectType As CodeBase.RENVEVIAComboBox
     Friend WithEvents LBL_ObjectType As System.Windows.Forms.Label
     Public WithEvents TXT_DAName As System.Windows.Forms.TextBox
     Public WithEvents FRA_ShowPipes As System.Windows.Forms.GroupBox
     Public WithEvents OPT_DisplayPipes_Selected As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DisplayPipes_All As System.Windows.Forms.RadioButton
     Public WithEvents BTN_SelectPipes_None As System.Windows.Forms.Button
-    Public WithEvents LST_ShowPipesJcts As CodeBase.AFTCheckedListBox
+    Public WithEvents LST_ShowPipesJcts As CodeBase.RENVEVIACheckedListBox
     Public WithEvents BTN_SelectPipes_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectSpecialPipes As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_Invert As System.Windows.Forms.Button

@@ -193,7 +193,7 @@ Partial Friend Class DesignAlertMgr_Form
         If Me.DuplicateFlag = False Then
             ' The first parameter takes whatever CMB_AvailableDA and CMB_DAUnits show after
             ' FillDAEditArea loaded them.
-            Dim ParamIndex As Integer = FormDesignAlertSet.AddDAParameter(CMB_AvailableDA.AFTListSelectedValue, 1, 0.0, CMB_DAUnits.Text)
+            Dim ParamIndex As Integer = FormDesignAlertSet.AddDAParameter(CMB_AvailableDA.RENVEVIAListSelectedValue, 1, 0.0, CMB_DAUnits.Text)
 
             'add new empty designalert set to the manager
             DesignAlertMgr.DesignAlertSet(DesignAlertIndex).CopyMeFrom(FormDesignAlertSet, False, False)
@@ -333,11 +333,11 @@ Partial Friend Class DesignAlertMgr_Form
         LoadFlag = True
         With CMB_DAObjectType
             .BindStart()
-            .AFTListAdd("Pipes", 2)
-            .AFTListAdd("General Junctions", 1)
-            .AFTListAdd("Compressors/Fans", 21)
-            .AFTListAdd("Valves", 23)
-            .AFTListAdd("Heat Exchangers", 22)
+            .RENVEVIAListAdd("Pipes", 2)
+            .RENVEVIAListAdd("General Junctions", 1)
+            .RENVEVIAListAdd("Compressors/Fans", 21)
+            .RENVEVIAListAdd("Valves", 23)
+            .RENVEVIAListAdd("Heat Exchangers", 22)
             .BindEnd()
         End With
         ' LoadFlag is cleared before the selection is set, so the object type handler does its
@@ -346,14 +346,14 @@ Partial Friend Class DesignAlertMgr_Form
         ' An index of 0 means there is no set yet, so the pipe type is used and the range combo
         ' starts at its first entry.
         If LocalDASetIndex = 0 Then 'New alert with no data set yet
-            CMB_DAObjectType.AFTListSetSelectedItem(objtypesEnum.objtypePipe, True)
+            CMB_DAObjectType.RENVEVIAListSetSelectedItem(objtypesEnum.objtypePipe, True)
             ' The handler is called directly so the dependent combos load even if setting the
             ' selection raised no event.
             Call CMB_DAObjectType_SelectedIndexChanged(CMB_DAObjectType, New System.EventArgs)
             CMB_ParamRange.SelectedIndex = 0 'intended to load combos
         Else
             TXT_DAName.Text = FormDesignAlertSet.DASetName
-            CMB_DAObjectType.AFTListSetSelectedItem(FormDesignAlertSet.DASetObjType, True)
+            CMB_DAObjectType.RENVEVIAListSetSelectedItem(FormDesignAlertSet.DASetObjType, True)
             Call CMB_DAObjectType_SelectedIndexChanged(CMB_DAObjectType, New System.EventArgs)
         End If
 
@@ -399,11 +399,11 @@ Partial Friend Class DesignAlertMgr_Form
         Dim OutputType As objtypesEnum
         Dim ObjIndex As Integer
 
-        OutputType = CMB_DAObjectType.AFTListSelectedValue
+        OutputType = CMB_DAObjectType.RENVEVIAListSelectedValue
 
         ' With no selection there is no parameter value to read.
         If CMB_AvailableDA.SelectedIndex < 0 Then Exit Sub
-        ObjIndex = CMB_AvailableDA.AFTListSelectedValue
+        ObjIndex = CMB_AvailableDA.RENVEVIAListSelectedValue
         '-----------------------------
         'Enable or disable data range
         '-----------------------------

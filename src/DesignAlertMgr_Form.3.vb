@@ -12,7 +12,7 @@ Partial Friend Class DesignAlertMgr_Form
         Dim RemoveObjsFlag As Boolean = False
         If LoadFlag Then Exit Sub
         If ObjTypeChangeCancel Then Exit Sub
-        Newtype = CMB_DAObjectType.AFTListSelectedValue
+        Newtype = CMB_DAObjectType.RENVEVIAListSelectedValue
         ' Objects are removed only for an existing alert that already has parameters, when both
         ' old and new types are valid (0 or more) and they differ.
         If FormDesignAlertSet.NumDesignAlertParams > 0 And Not NewAlertFlag Then
@@ -60,21 +60,21 @@ Partial Friend Class DesignAlertMgr_Form
                     PreventParamUpdateFlag = False
                     ' The second argument is the index into the output parameter array and becomes
                     ' the item's value; display order follows these calls, not index order.
-                    .AFTListAdd(StripAvg(PipeOutputParams(3).OutputCtrlName), 3)      'avg vel
-                    .AFTListAdd(StripAvg(PipeOutputParams(4).OutputCtrlName), 4)      'mass flow
-                    .AFTListAdd(StripAvg(PipeOutputParams(7).OutputCtrlName), 7)      'volume flow
-                    .AFTListAdd(StripAvg(PipeOutputParams(10).OutputCtrlName), 10)    'energy flow
-                    .AFTListAdd(StripAvg(PipeOutputParams(13).OutputCtrlName), 13)    'surge Vel
-                    .AFTListAdd(StripAvg(PipeOutputParams(23).OutputCtrlName), 23)    'heat transfer
-                    .AFTListAdd(StripAvg(PipeOutputParams(34).OutputCtrlName), 34)    'input pressure
-                    .AFTListAdd(StripAvg(PipeOutputParams(37).OutputCtrlName), 37)    'output pressure
-                    .AFTListAdd(StripAvg(PipeOutputParams(41).OutputCtrlName), 41)    'density
-                    .AFTListAdd(StripAvg(PipeOutputParams(44).OutputCtrlName), 44)    'np
-                    .AFTListAdd(StripAvg(PipeOutputParams(85).OutputCtrlName), 85)    'friction factor
-                    .AFTListAdd(StripAvg(PipeOutputParams(123).OutputCtrlName), 123)  'delta pressure
-                    .AFTListAdd(StripAvg(PipeOutputParams(124).OutputCtrlName), 124)  'input surge pressure
-                    .AFTListAdd(StripAvg(PipeOutputParams(125).OutputCtrlName), 125)  'output surge pressure
-                    .AFTListAdd(StripAvg(PipeOutputParams(126).OutputCtrlName), 126)  'delta surge pressure
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(3).OutputCtrlName), 3)      'avg vel
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(4).OutputCtrlName), 4)      'mass flow
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(7).OutputCtrlName), 7)      'volume flow
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(10).OutputCtrlName), 10)    'energy flow
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(13).OutputCtrlName), 13)    'surge Vel
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(23).OutputCtrlName), 23)    'heat transfer
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(34).OutputCtrlName), 34)    'input pressure
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(37).OutputCtrlName), 37)    'output pressure
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(41).OutputCtrlName), 41)    'density
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(44).OutputCtrlName), 44)    'np
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(85).OutputCtrlName), 85)    'friction factor
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(123).OutputCtrlName), 123)  'delta pressure
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(124).OutputCtrlName), 124)  'input surge pressure
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(125).OutputCtrlName), 125)  'output surge pressure
+                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(126).OutputCtrlName), 126)  'delta surge pressure
                     PreventParamUpdateFlag = True
                     .BindEnd()
                     PreventParamUpdateFlag = False
@@ -84,16 +84,16 @@ Partial Friend Class DesignAlertMgr_Form
                     PreventParamUpdateFlag = True
                     .BindStart()
                     PreventParamUpdateFlag = False
-                    .AFTListAdd(StripAvg(JctOutputParams(1).OutputCtrlName), 1)      'P(kPa)
-                    .AFTListAdd(StripAvg(JctOutputParams(2).OutputCtrlName), 2)      'P(kg/s)
-                    .AFTListAdd(StripAvg(JctOutputParams(3).OutputCtrlName), 3)      'P(m3/s)
-                    .AFTListAdd(StripAvg(JctOutputParams(4).OutputCtrlName), 4)      'H(kJ/s)
-                    .AFTListAdd(StripAvg(JctOutputParams(5).OutputCtrlName), 5)      'T(C)
-                    .AFTListAdd(StripAvg(JctOutputParams(6).OutputCtrlName), 6)      'Density kg/m3
+                    .RENVEVIAListAdd(StripAvg(JctOutputParams(1).OutputCtrlName), 1)      'P(kPa)
+                    .RENVEVIAListAdd(StripAvg(JctOutputParams(2).OutputCtrlName), 2)      'P(kg/s)
+                    .RENVEVIAListAdd(StripAvg(JctOutputParams(3).OutputCtrlName), 3)      'P(m3/s)
+                    .RENVEVIAListAdd(StripAvg(JctOutputParams(4).OutputCtrlName), 4)      'H(kJ/s)
+                    .RENVEVIAListAdd(StripAvg(JctOutputParams(5).OutputCtrlName), 5)      'T(C)
+                    .RENVEVIAListAdd(StripAvg(JctOutputParams(6).OutputCtrlName), 6)      'Density kg/m3
                     Dim AppNum As String = ""
                     ' Element pressure (index 69) is offered only when GetAppNumber returns 6.
                     If GetAppNumber(AppNum) = 6 Then
-                        .AFTListAdd(StripAvg(JctOutputParams(69).OutputCtrlName), 69)  'Element Pressure
+                        .RENVEVIAListAdd(StripAvg(JctOutputParams(69).OutputCtrlName), 69)  'Element Pressure
                     End If
                     PreventParamUpdateFlag = True
                     .BindEnd()
@@ -104,15 +104,15 @@ Partial Friend Class DesignAlertMgr_Form
                     PreventParamUpdateFlag = True
                     .BindStart()
                     PreventParamUpdateFlag = False
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(3).OutputCtrlName), 3)    'Input Pressure
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(2).OutputCtrlName), 2)    'Output Pressure
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(9).OutputCtrlName), 9)    'dp
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(7).OutputCtrlName), 7)    'flow
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(6).OutputCtrlName), 6)    'eta
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(42).OutputCtrlName), 42)    'power(kw)
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(43).OutputCtrlName), 43)    'power(hp)
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(44).OutputCtrlName), 44)    'power(btuph)
-                    .AFTListAdd(StripAvg(PumpSumOutputParams(45).OutputCtrlName), 45)    'specific energy (kj/kg)
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(3).OutputCtrlName), 3)    'Input Pressure
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(2).OutputCtrlName), 2)    'Output Pressure
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(9).OutputCtrlName), 9)    'dp
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(7).OutputCtrlName), 7)    'flow
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(6).OutputCtrlName), 6)    'eta
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(42).OutputCtrlName), 42)    'power(kw)
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(43).OutputCtrlName), 43)    'power(hp)
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(44).OutputCtrlName), 44)    'power(btuph)
+                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(45).OutputCtrlName), 45)    'specific energy (kj/kg)
                     PreventParamUpdateFlag = True
                     .BindEnd()
                     PreventParamUpdateFlag = False
@@ -122,15 +122,15 @@ Partial Friend Class DesignAlertMgr_Form
                     PreventParamUpdateFlag = True
                     .BindStart()
                     PreventParamUpdateFlag = False
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(4).OutputCtrlName), 4)    'flow dp
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(7).OutputCtrlName), 7)    'Input Pressure
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(8).OutputCtrlName), 8)    'Output Pressure
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(23).OutputCtrlName), 23)    'surge pressure
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(9).OutputCtrlName), 9)    'CV
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(10).OutputCtrlName), 10)    'Mass Flow
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(3).OutputCtrlName), 3)    'Input t
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(6).OutputCtrlName), 6)    'Output t
-                    .AFTListAdd(StripAvg(ValveSumOutputParams(17).OutputCtrlName), 17)    'delta t
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(4).OutputCtrlName), 4)    'flow dp
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(7).OutputCtrlName), 7)    'Input Pressure
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(8).OutputCtrlName), 8)    'Output Pressure
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(23).OutputCtrlName), 23)    'surge pressure
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(9).OutputCtrlName), 9)    'CV
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(10).OutputCtrlName), 10)    'Mass Flow
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(3).OutputCtrlName), 3)    'Input t
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(6).OutputCtrlName), 6)    'Output t
+                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(17).OutputCtrlName), 17)    'delta t
                     PreventParamUpdateFlag = True
                     .BindEnd()
                     PreventParamUpdateFlag = False
@@ -140,12 +140,12 @@ Partial Friend Class DesignAlertMgr_Form
                     PreventParamUpdateFlag = True
                     .BindStart()
                     PreventParamUpdateFlag = False
-                    .AFTListAdd(StripAvg(HexSumOutputParams(7).OutputCtrlName), 7)  'dp
-                    .AFTListAdd(StripAvg(HexSumOutputParams(17).OutputCtrlName), 17)  'delta t
-                    .AFTListAdd(StripAvg(HexSumOutputParams(14).OutputCtrlName), 14)  'power
-                    .AFTListAdd(StripAvg(HexSumOutputParams(6).OutputCtrlName), 6)  'output t
-                    .AFTListAdd(StripAvg(HexSumOutputParams(2).OutputCtrlName), 2)  'Input Pressure
-                    .AFTListAdd(StripAvg(HexSumOutputParams(3).OutputCtrlName), 3)  'OutputPressure
+                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(7).OutputCtrlName), 7)  'dp
+                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(17).OutputCtrlName), 17)  'delta t
+                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(14).OutputCtrlName), 14)  'power
+                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(6).OutputCtrlName), 6)  'output t
+                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(2).OutputCtrlName), 2)  'Input Pressure
+                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(3).OutputCtrlName), 3)  'OutputPressure
                     PreventParamUpdateFlag = True
                     .BindEnd()
                     PreventParamUpdateFlag = False
@@ -193,7 +193,7 @@ Partial Friend Class DesignAlertMgr_Form
         ' array, and CopyTo copies nothing.
         ReDim AllObjArray(0)
         ReDim AllObjArray(LST_ShowPipesJcts.Items.Count - 1)
-        LST_ShowPipesJcts.AFTList.CopyTo(AllObjArray, 0)
+        LST_ShowPipesJcts.RENVEVIAList.CopyTo(AllObjArray, 0)
     End Sub
 
     Private Sub BTN_DeleteDesignAlert_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_DeleteDesignAlert.Click
@@ -336,7 +336,7 @@ Partial Friend Class DesignAlertMgr_Form
         LoadFlag = True
         Dim NumPrevItems As Integer
         Dim CheckedPipes As List(Of AFTListItem)
-        NumPrevItems = LST_ShowPipesJcts.AFTList.Count
+        NumPrevItems = LST_ShowPipesJcts.RENVEVIAList.Count
         ' Save the checked items before the reload replaces the list, then recheck them after.
         CheckedPipes = SaveCheckedItemsInList(LST_ShowPipesJcts)
         Call LoadPipesIntoList(LST_ShowPipesJcts)
@@ -363,7 +363,7 @@ Partial Friend Class DesignAlertMgr_Form
         End If
         Dim NumPrevItems As Integer
         Dim CheckedPipes As List(Of AFTListItem)
-        NumPrevItems = LST_ShowPipesJcts.AFTList.Count
+        NumPrevItems = LST_ShowPipesJcts.RENVEVIAList.Count
         CheckedPipes = SaveCheckedItemsInList(LST_ShowPipesJcts)
         Call LoadJctsIntoList(LST_ShowPipesJcts, JType)
         Call SelectItemsInListfromListOfAFTITems(LST_ShowPipesJcts, CheckedPipes)
@@ -404,13 +404,13 @@ Partial Friend Class DesignAlertMgr_Form
             ' Hidden during the bulk change to avoid redrawing each row.
             .Visible = False
             Selected = True
-            For I = 0 To .AFTList.Count - 1
+            For I = 0 To .RENVEVIAList.Count - 1
                 ' Only rows whose state differs are set, so unchanged rows raise no check events.
                 If Selected <> DirectCast(.GetItemChecked(I), Boolean) Then
                     .SetItemChecked(I, Selected)
                 End If
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
         LoadFlag = False
@@ -428,10 +428,10 @@ Partial Friend Class DesignAlertMgr_Form
         With LST_ShowPipesJcts
             If .Items.Count = 0 Then Exit Sub
             .Visible = False
-            For I = 0 To .AFTList.Count - 1
+            For I = 0 To .RENVEVIAList.Count - 1
                 .SetItemChecked(I, Not .GetItemChecked(I))
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
         LoadFlag = False
@@ -451,12 +451,12 @@ Partial Friend Class DesignAlertMgr_Form
             If .Items.Count = 0 Then Exit Sub
             .Visible = False
             Selected = False
-            For I = 0 To LST_ShowPipesJcts.AFTList.Count - 1
+            For I = 0 To LST_ShowPipesJcts.RENVEVIAList.Count - 1
                 If Selected <> DirectCast(LST_ShowPipesJcts.GetItemChecked(I), Boolean) Then
                     LST_ShowPipesJcts.SetItemChecked(I, Selected)
                 End If
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
         LoadFlag = False
@@ -476,7 +476,7 @@ Partial Friend Class DesignAlertMgr_Form
         With LST_ShowPipesJcts
             If .Items.Count = 0 Then Exit Sub
             .Visible = False
-            For I = 0 To .AFTList.Count - 1
+            For I = 0 To .RENVEVIAList.Count - 1
                 Selected = False
 
                 ' A row is checked exactly when its pipe or junction is selected in the workspace.
@@ -484,11 +484,11 @@ Partial Friend Class DesignAlertMgr_Form
                     Case objtypesEnum.objtypePipe
                         ' An item's Value is the index into PipeObj, or into JctObj for the
                         ' junction and summary types.
-                        If PipeObj(LST_ShowPipesJcts.AFTList(I).Value).Selected Then
+                        If PipeObj(LST_ShowPipesJcts.RENVEVIAList(I).Value).Selected Then
                             Selected = True
                         End If
                     Case objtypesEnum.objtypeJct, objtypesEnum.objtypePumpSummary, objtypesEnum.objtypeHexSummary, objtypesEnum.objtypeValveSummary, objtypesEnum.objtypeTankSummary
-                        If JctObj(LST_ShowPipesJcts.AFTList(I).Value).Selected Then
+                        If JctObj(LST_ShowPipesJcts.RENVEVIAList(I).Value).Selected Then
                             Selected = True
                         End If
                     Case objtypesEnum.objtypeForceSet
@@ -499,7 +499,7 @@ Partial Friend Class DesignAlertMgr_Form
 
                 End If
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
         LoadFlag = False
@@ -520,7 +520,7 @@ Partial Friend Class DesignAlertMgr_Form
         Dim PipeOrJctNUmber As Integer 'number of selected pipe or jct
         Dim I As Integer 'index in list of selected pipes
         Dim NewI As Integer 'index of pipes with new selection
-        Dim NewParentCtrl As AFTCheckedListBox 'pipelist control on SelectSpecial form
+        Dim NewParentCtrl As RENVEVIACheckedListBox 'pipelist control on SelectSpecial form
         Dim NewSelectionForm As SelectSpecial_Form
         If LST_ShowPipesJcts.Items.Count = 0 Then Exit Sub
         LoadFlag = True
@@ -539,9 +539,9 @@ Partial Friend Class DesignAlertMgr_Form
                 Case objtypesEnum.objtypeForceSet
                     Exit Sub
             End Select
-            For I = 0 To NewParentCtrl.AFTList.Count - 1  'go through list of pipes in the table on the screen
-                PipeOrJctNUmber = NewParentCtrl.AFTList(I).Value
-                NewI = LST_ShowPipesJcts.AFTListGetIndex(PipeOrJctNUmber)  'get index of pipe in new form
+            For I = 0 To NewParentCtrl.RENVEVIAList.Count - 1  'go through list of pipes in the table on the screen
+                PipeOrJctNUmber = NewParentCtrl.RENVEVIAList(I).Value
+                NewI = LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeOrJctNUmber)  'get index of pipe in new form
                 If LST_ShowPipesJcts.GetItemChecked(I) = True Then
                     NewParentCtrl.SetItemChecked(NewI, True)
                 Else
@@ -555,11 +555,11 @@ Partial Friend Class DesignAlertMgr_Form
                 Exit Sub
             End If
             LST_ShowPipesJcts.Visible = False
-            For I = 0 To NewParentCtrl.AFTList.Count - 1
-                PipeOrJctNUmber = NewParentCtrl.AFTList(I).Value
+            For I = 0 To NewParentCtrl.RENVEVIAList.Count - 1
+                PipeOrJctNUmber = NewParentCtrl.RENVEVIAList(I).Value
                 ' Rows are matched by object number, not by position, so the two lists may order
                 ' objects differently.
-                NewI = LST_ShowPipesJcts.AFTListGetIndex(PipeOrJctNUmber)  'get index of pipe in new form
+                NewI = LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeOrJctNUmber)  'get index of pipe in new form
                 If NewParentCtrl.GetItemChecked(I) = True Then
                     LST_ShowPipesJcts.SetItemChecked(NewI, True)
                 Else
@@ -653,7 +653,7 @@ Partial Friend Class DesignAlertMgr_Form
         ' A single-row update is passed only for a saved alert outside a load; otherwise -1 asks
         ' for a full rebuild.
         If Not LoadFlag And CurrentDASetIndex > 0 Then
-            Index = DirectCast(sender, AFTCheckedListBox).SelectedIndex
+            Index = DirectCast(sender, RENVEVIACheckedListBox).SelectedIndex
         End If
         If Not LoadFlag Then
             UpdateControlsOnSelection(Index)

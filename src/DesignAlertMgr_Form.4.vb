@@ -111,7 +111,7 @@ Partial Friend Class DesignAlertMgr_Form
         Else
             ' With no alert selected and outside output-window use, the type chosen in the combo
             ' box decides which total the count is shown against.
-            Select Case CMB_DAObjectType.AFTListSelectedValue()
+            Select Case CMB_DAObjectType.RENVEVIAListSelectedValue()
                 Case objtypesEnum.objtypePipe
                     LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, MaxPipeIndex)
                 Case objtypesEnum.objtypeJct

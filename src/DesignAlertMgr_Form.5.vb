@@ -31,7 +31,7 @@ Partial Class DesignAlertMgr_Form
                     tempNewDA.MinMax = 0
                 End If
             End If
-            tempNewDA.Parameter = CMB_AvailableDA.AFTListSelectedValue
+            tempNewDA.Parameter = CMB_AvailableDA.RENVEVIAListSelectedValue
             'Add this one to param array and update the node
             tempNewDA.Units = CMB_DAUnits.Text.Trim
             ' An empty value box stores 0 rather than leaving the old value.
@@ -43,7 +43,7 @@ Partial Class DesignAlertMgr_Form
             DesignAlertMgr.DesignAlertSet(CurrentDASetIndex).DesignAlertParam(1) = tempNewDA
             ' This runs after the assignment above, so the manager's alert takes the type chosen
             ' in the object-type combo box rather than the one held in tempNewDA.
-            DesignAlertMgr.DesignAlertSet(CurrentDASetIndex).DesignAlertParam(1).ObjType = CMB_DAObjectType.AFTListSelectedValue 'this is a special block to deal with design alerts that are applied to more than one type of object (heat exchangers or pumps)
+            DesignAlertMgr.DesignAlertSet(CurrentDASetIndex).DesignAlertParam(1).ObjType = CMB_DAObjectType.RENVEVIAListSelectedValue 'this is a special block to deal with design alerts that are applied to more than one type of object (heat exchangers or pumps)
 
             'also update the necessary information in the tree view.
             Tree_ExistingDAs.FocusedNode.SetValue(cl_AlertParam, DesignAlertMgr.DesignAlertSet(CurrentDASetIndex).DesignAlertParam(1).GetDisplayString)
@@ -85,9 +85,9 @@ Partial Class DesignAlertMgr_Form
                 ' are listed.
                 If OPT_DisplayPipes_Selected.Checked = True Then
                     Dim tempDA As DesignAlertGroup = DesignAlertMgr.DesignAlertSet(CurrentDASetIndex)
-                    If tempDA.IsObjectIndexUsed(RetrievedItem.Value) Then LST_ShowPipesJcts.AFTListAdd(RetrievedItem.Name, RetrievedItem.Value)
+                    If tempDA.IsObjectIndexUsed(RetrievedItem.Value) Then LST_ShowPipesJcts.RENVEVIAListAdd(RetrievedItem.Name, RetrievedItem.Value)
                 Else
-                    LST_ShowPipesJcts.AFTListAdd(RetrievedItem.Name, RetrievedItem.Value)
+                    LST_ShowPipesJcts.RENVEVIAListAdd(RetrievedItem.Name, RetrievedItem.Value)
                 End If
             Next
         Else
@@ -100,9 +100,9 @@ Partial Class DesignAlertMgr_Form
             For Each SearchItem As AFTListItem In SearchedItems
                 If OPT_DisplayPipes_Selected.Checked = True Then
                     Dim tempDA As DesignAlertGroup = DesignAlertMgr.DesignAlertSet(CurrentDASetIndex)
-                    If tempDA.IsObjectIndexUsed(SearchItem.Value) Then LST_ShowPipesJcts.AFTListAdd(SearchItem.Name, SearchItem.Value)
+                    If tempDA.IsObjectIndexUsed(SearchItem.Value) Then LST_ShowPipesJcts.RENVEVIAListAdd(SearchItem.Name, SearchItem.Value)
                 Else
-                    LST_ShowPipesJcts.AFTListAdd(SearchItem.Name, SearchItem.Value)
+                    LST_ShowPipesJcts.RENVEVIAListAdd(SearchItem.Name, SearchItem.Value)
                 End If
             Next
             SearchTypedFlag = True
@@ -168,7 +168,7 @@ Partial Class DesignAlertMgr_Form
                 Search_LSTShowPipesJcts.Enabled = True
 
                 PreventParamUpdateFlag = True
-                CMB_DAObjectType.AFTListSetSelectedItem(CInt(FormDesignAlertSet.DASetObjType), True)
+                CMB_DAObjectType.RENVEVIAListSetSelectedItem(CInt(FormDesignAlertSet.DASetObjType), True)
                 ' A group with no parameters leaves the value, range and unit controls showing
                 ' whatever they held before.
                 If tempDAGroup.NumDesignAlertParams > 0 Then
@@ -182,10 +182,10 @@ Partial Class DesignAlertMgr_Form
                     End If
 
                     TXT_DAValue.Text = CType(tempAlert.Value, String)
-                    CMB_AvailableDA.AFTListSetSelectedItem(tempAlert.Parameter, True)
+                    CMB_AvailableDA.RENVEVIAListSetSelectedItem(tempAlert.Parameter, True)
 
                     'This ensures that the unit combo box is updated properly.
-                    CMB_DAUnits.AFTListSetSelectedItem(tempAlert.Units, True)
+                    CMB_DAUnits.RENVEVIAListSetSelectedItem(tempAlert.Units, True)
                 End If
             End If
         End If

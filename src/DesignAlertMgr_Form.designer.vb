@@ -117,7 +117,7 @@ Partial Class DesignAlertMgr_Form
         'BTN_CreateDesignAlert
         '
         Me.BTN_CreateDesignAlert.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.BTN_CreateDesignAlert.Image = My.Resources.Resources.renvevia16_plusgreen
+        Me.BTN_CreateDesignAlert.Image = My.Resources.Resources.aft16_plusgreen
         Me.BTN_CreateDesignAlert.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.BTN_CreateDesignAlert.Name = "BTN_CreateDesignAlert"
         Me.BTN_CreateDesignAlert.Size = New System.Drawing.Size(23, 20)
@@ -133,7 +133,7 @@ Partial Class DesignAlertMgr_Form
         '
         Me.BTN_MoveUpInList.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.BTN_MoveUpInList.Enabled = False
-        Me.BTN_MoveUpInList.Image = My.Resources.Resources.renvevia16_Arrowblueup
+        Me.BTN_MoveUpInList.Image = My.Resources.Resources.aft16_Arrowblueup
         Me.BTN_MoveUpInList.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.BTN_MoveUpInList.Name = "BTN_MoveUpInList"
         Me.BTN_MoveUpInList.Size = New System.Drawing.Size(23, 20)
@@ -144,7 +144,7 @@ Partial Class DesignAlertMgr_Form
         '
         Me.BTN_MoveDownInList.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.BTN_MoveDownInList.Enabled = False
-        Me.BTN_MoveDownInList.Image = My.Resources.Resources.renvevia16_Arrowbluedown
+        Me.BTN_MoveDownInList.Image = My.Resources.Resources.aft16_Arrowbluedown
         Me.BTN_MoveDownInList.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.BTN_MoveDownInList.Name = "BTN_MoveDownInList"
         Me.BTN_MoveDownInList.Size = New System.Drawing.Size(23, 20)
@@ -160,7 +160,7 @@ Partial Class DesignAlertMgr_Form
         '
         Me.BTN_DuplicateAlert.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.BTN_DuplicateAlert.Enabled = False
-        Me.BTN_DuplicateAlert.Image = My.Resources.Resources.renvevia16_Copy
+        Me.BTN_DuplicateAlert.Image = My.Resources.Resources.aft16_Copy
         Me.BTN_DuplicateAlert.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.BTN_DuplicateAlert.Name = "BTN_DuplicateAlert"
         Me.BTN_DuplicateAlert.Size = New System.Drawing.Size(23, 20)
@@ -171,7 +171,7 @@ Partial Class DesignAlertMgr_Form
         '
         Me.BTN_DeleteDesignAlert.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.BTN_DeleteDesignAlert.Enabled = False
-        Me.BTN_DeleteDesignAlert.Image = My.Resources.Resources.renvevia16_Delete
+        Me.BTN_DeleteDesignAlert.Image = My.Resources.Resources.aft16_Delete
         Me.BTN_DeleteDesignAlert.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.BTN_DeleteDesignAlert.Name = "BTN_DeleteDesignAlert"
         Me.BTN_DeleteDesignAlert.Size = New System.Drawing.Size(23, 20)
@@ -180,7 +180,7 @@ Partial Class DesignAlertMgr_Form
         'BTN_DeleteAllAlerts
         '
         Me.BTN_DeleteAllAlerts.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.BTN_DeleteAllAlerts.Image = My.Resources.Resources.renvevia16_Eraser
+        Me.BTN_DeleteAllAlerts.Image = My.Resources.Resources.aft16_Eraser
         Me.BTN_DeleteAllAlerts.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.BTN_DeleteAllAlerts.Name = "BTN_DeleteAllAlerts"
         Me.BTN_DeleteAllAlerts.Size = New System.Drawing.Size(23, 20)
@@ -580,7 +580,7 @@ Partial Class DesignAlertMgr_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(475, 448)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -596,7 +596,7 @@ Partial Class DesignAlertMgr_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(571, 448)
         Me.BTN_Help.Name = "BTN_Help"
@@ -612,7 +612,7 @@ Partial Class DesignAlertMgr_Form
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(379, 448)
         Me.BTN_OK.Name = "BTN_OK"
@@ -768,7 +768,7 @@ Partial Class DesignAlertMgr_Form
         Me.BTN_SaveAlertsToFile.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_SaveAlertsToFile.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_SaveAlertsToFile.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_SaveAlertsToFile.Image = My.Resources.Resources.renvevia16_Save_As
+        Me.BTN_SaveAlertsToFile.Image = My.Resources.Resources.aft16_Save_As
         Me.BTN_SaveAlertsToFile.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SaveAlertsToFile.Location = New System.Drawing.Point(14, 448)
         Me.BTN_SaveAlertsToFile.Name = "BTN_SaveAlertsToFile"
@@ -784,7 +784,7 @@ Partial Class DesignAlertMgr_Form
         Me.BTN_LoadAlertsFromFile.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_LoadAlertsFromFile.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_LoadAlertsFromFile.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_LoadAlertsFromFile.Image = My.Resources.Resources.renvevia16_load
+        Me.BTN_LoadAlertsFromFile.Image = My.Resources.Resources.aft16_load
         Me.BTN_LoadAlertsFromFile.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_LoadAlertsFromFile.Location = New System.Drawing.Point(172, 448)
         Me.BTN_LoadAlertsFromFile.Name = "BTN_LoadAlertsFromFile"

@@ -1433,7 +1433,7 @@ Friend Class DesignRequirementMgr
 
             If (ObjType = -2) Or IsRelevantConstraintSet(ObjType, mvarConstraintSet(CurrentIndex)) Then
 
-                Dim Temp As New RENVEVIAListItem
+                Dim Temp As New AFTListItem
                 Temp.Name = mvarConstraintSet(CurrentIndex).SetName
                 ' The list item's Value is the set's current index. It stays valid only until a
                 ' set before it is deleted.
@@ -1459,7 +1459,7 @@ Friend Class DesignRequirementMgr
 
             If (ObjType = -2) Or IsRelevantConstraintSet(ObjType, mvarConstraintSet(CurrentIndex)) Then
 
-                Dim Temp As New RENVEVIAListItem
+                Dim Temp As New AFTListItem
                 Temp.Name = mvarConstraintSet(CurrentIndex).SetName
                 Temp.Value = CurrentIndex
                 SourceControl.RENVEVIAList.Add(Temp)

@@ -310,7 +310,7 @@ Imports StackFrame = System.Diagnostics.StackFrame
             ' Reads the image width, so every node must already carry an image when it reaches
             ' this point.
             nd.TopLeftMargin = New SizeF(m.Width + nd.Image.Image.Width, m.Height)
-            nd.Image.Image = AFTJunctionImages.ReplaceColor(DirectCast(nd.Image.Image, Bitmap), System.Drawing.Color.White)
+            nd.Image.Image = RENVEVIAJunctionImages.ReplaceColor(DirectCast(nd.Image.Image, Bitmap), System.Drawing.Color.White)
             backdrawing.Pen = Nothing
 
 

@@ -216,7 +216,7 @@ Friend Class DiagramTreeNode
             Case DiagramTreeNodeTypeEnum.TreeNodeTypeRootPipes
                 Me.Image.Image = My.Resources.OptSumry_LinkedPipes
             Case DiagramTreeNodeTypeEnum.TreeNodeTypeRootGeneralInfo
-                Me.Image.Image = My.Resources.renvevia16_Table_Of_Contents
+                Me.Image.Image = My.Resources.aft16_Table_Of_Contents
                 Me.HasDetails = True
             Case DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCost
                 Me.Image.Image = My.Resources.Sizing_16x16_SizeCost
@@ -225,7 +225,7 @@ Friend Class DiagramTreeNode
             Case DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostAutoSizeIncludeWhenChanged
                 Me.Image.Image = My.Resources.Sizing_16x16_SizeCost
             Case DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostNoSizeExclude
-                Me.Image.Image = My.Resources.renvevia16_warning_YellowCircle
+                Me.Image.Image = My.Resources.aft16_warning_YellowCircle
             Case DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostNoSizeInclude
                 Me.Image.Image = My.Resources.Sizing_16x16_Cost
             Case DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup
@@ -238,7 +238,7 @@ Friend Class DiagramTreeNode
         End Select
 
         'Bug 5280:  so I can make this 32 by 32 pixels if I need to.
-        If Me.Image.Image Is Nothing Then Me.Image.Image = My.Resources.renvevia16_Arrow_Blue_Right_2
+        If Me.Image.Image Is Nothing Then Me.Image.Image = My.Resources.aft16_Arrow_Blue_Right_2
 
         ' The parts are added only after their images are set. The detail toggle is left out
         ' entirely for types without details.
@@ -278,7 +278,7 @@ Friend Class DiagramTreeNode
 
                 ' A hidden node is left collapsed: a plus icon if it has children, no icon if not.
                 If NodesOut.Count > 0 Then
-                    ImageExpandCollapseNodes.Image = My.Resources.renvevia16_plus_dia
+                    ImageExpandCollapseNodes.Image = My.Resources.aft16_plus_dia
                 Else
                     ImageExpandCollapseNodes.Image = Nothing
                 End If
@@ -343,7 +343,7 @@ Friend Class DiagramTreeNode
                     ' header after resizing.
                     Image.Top = Top + 2
                     Me.ImageExpandCollapseNodes.Top = Me.Top + 2
-                    ImageExpandCollapseDetail.Image = My.Resources.RENVEVIA16_ChevronDblDown
+                    ImageExpandCollapseDetail.Image = My.Resources.AFT16_ChevronDblDown
                     ExpandedDetail = False
                 ElseIf Not Details(0).Visible Or ExpandOrCollapse = ExpandOrCollapseDetailEnum.Expand Then
 
@@ -375,7 +375,7 @@ Friend Class DiagramTreeNode
                         Me.Details(i).Printable = True
                     Next
 
-                    ImageExpandCollapseDetail.Image = My.Resources.RENVEVIA16_ChevronDblUp
+                    ImageExpandCollapseDetail.Image = My.Resources.AFT16_ChevronDblUp
                     ExpandedDetail = True
 
                     If Details.Count = 1 Then

@@ -349,7 +349,7 @@ Friend Class DiagramTreeNodeDetailItem
 
         ' Items cannot be changed while a WinForms list has a DataSource, so it is cleared before
         ' adding rows.
-        If TypeOf List1 Is AFTListBox Then List1.DataSource = Nothing
+        If TypeOf List1 Is RENVEVIAListBox Then List1.DataSource = Nothing
 
         Dim i As Integer
         'Optimization Info
@@ -423,7 +423,7 @@ Friend Class DiagramTreeNodeDetailItem
     ''' </summary>
     Public Sub DispGenCostInfo(ByRef List1 As ListBox)
 
-        If TypeOf List1 Is AFTListBox Then List1.DataSource = Nothing
+        If TypeOf List1 Is RENVEVIAListBox Then List1.DataSource = Nothing
         If CostOrSizingLevel() = optlevelEnum.optlevelNone Then Exit Sub
 
         Dim i As Integer

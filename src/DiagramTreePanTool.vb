@@ -16,10 +16,10 @@ Public Class DiagramTreePanTool
 
     Sub New(ByVal view As GoView)
         MyBase.New(view)
-        Dim aBitmap As Bitmap = My.Resources.renvevia16_hand
+        Dim aBitmap As Bitmap = My.Resources.aft16_hand
         ' Pixels of this color in the hand bitmaps become transparent in the cursors.
         aBitmap.MakeTransparent(Color.FromArgb(255, 174, 201))
-        Dim aBitmap2 As Bitmap = My.Resources.renvevia16_handclosed
+        Dim aBitmap2 As Bitmap = My.Resources.aft16_handclosed
         aBitmap2.MakeTransparent(Color.FromArgb(255, 174, 201))
         panDefault = New Cursor(aBitmap.GetHicon())
         panGrab = New Cursor(aBitmap2.GetHicon())
@@ -38,7 +38,7 @@ Public Class DiagramTreePanTool
         Origin = New PointF(Me.LastInput.MouseEventArgs.X, Me.LastInput.MouseEventArgs.Y)
         Me.View.Cursor = panGrab
         ' The view must be an RENVEVIADiagram, or the cast throws.
-        CType(Me.View, RENVEVIADiagram).Scrolling = True
+        CType(Me.View, AFTDiagram).Scrolling = True
         MyBase.DoMouseDown()
     End Sub
 

@@ -318,7 +318,7 @@ Partial Module Dialog_Mod
             ' text.
             If Not Msg = vbNullString Then
                 ' The heading is prepended only once all module blocks have been collected.
-                Msg = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following modules WERE USED in this model originally, but are NOT CURRENTLY ACTIVE in " & RENVEVIAAppName & ":" _
+                Msg = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following modules WERE USED in this model originally, but are NOT CURRENTLY ACTIVE in " & AFTAppName & ":" _
                      ) & ControlChars.CrLf & ControlChars.CrLf & Msg
                 ' Batch mode shows no Yes/No prompt. If every needed module can be activated,
                 ' opening continues without asking. If any cannot, the flags are rolled back and
@@ -422,7 +422,7 @@ Partial Module Dialog_Mod
             ' Here Msg was reset to an empty string, so this is true only if at least one module
             ' was switched off above.
             If Not Msg = vbNullString Then
-                Msg = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following module(s) are active but are NOT NEEDED in " & RENVEVIAAppName & " for this model:") _
+                Msg = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following module(s) are active but are NOT NEEDED in " & AFTAppName & " for this model:") _
                       & ControlChars.CrLf & ControlChars.CrLf & Msg _
                       & ControlChars.CrLf & LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "It is recommended that they be deactivated to avoid additional pipe and junction parameters being required to define the model and to avoid future dependency on these modules after the model is saved.") _
                       & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The modules may be reactivated from the Options menu.") _

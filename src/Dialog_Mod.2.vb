@@ -103,7 +103,7 @@ Partial Module Dialog_Mod
             Exit Sub
         End If
 
-        FORMWorkspace.DiagramWS.RENVEVIAPageConfiguration.ShowPages = False
+        FORMWorkspace.DiagramWS.AFTPageConfiguration.ShowPages = False
         FORMWorkspace.DiagramWS.ResetPrintArea(True)
 
         ' The autosave timers stay stopped while reading. Only the successful path at the end
@@ -136,7 +136,7 @@ Partial Module Dialog_Mod
         ' Demo Option 2 file.
         ResultCode = CheckForDemo2File(FileNum)
         If ResultCode > 0 Then 'Try to open file created in the RENVEVIA Fathom Demo
-            errmsg = "Cannot open file created in the " & GlobalDeclarations.RENVEVIAAppName & " Demo."
+            errmsg = "Cannot open file created in the " & GlobalDeclarations.AFTAppName & " Demo."
             GoTo HandleError1
         ElseIf ResultCode < 0 Then
             'opened demo file
@@ -1052,7 +1052,7 @@ Skip_Workspace_Prefs:
         If ConvertFile Then
             Cursor.Current = Cursors.Default
 
-            temp = "When the file is saved it will be in " & RENVEVIAAppNameVer & " format. Do you want to rename the file with .ARO extension?"
+            temp = "When the file is saved it will be in " & AFTAppNameVer & " format. Do you want to rename the file with .ARO extension?"
             dlgrslt = ShowMessage(temp, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, , , Windows.Forms.MessageBoxDefaultButton.Button2)
             If dlgrslt = System.Windows.Forms.DialogResult.Yes Then  'Remember to include filename & path in cmn dialog for saving
                 ' The last three characters are replaced, assuming a three-letter extension. For
@@ -1083,7 +1083,7 @@ Skip_Workspace_Prefs:
 
 
 HandleError1: '
-        f = "An error occurred reading file into " & RENVEVIAAppName & "."
+        f = "An error occurred reading file into " & AFTAppName & "."
         FORMMDI.displayStatus(f)
 
         ' The report joins any Err description, errmsg (a specific error or the last status text),
@@ -1092,7 +1092,7 @@ HandleError1: '
         If Err.Number > 0 Then f = f & ControlChars.CrLf & ControlChars.CrLf & Err.Description & ControlChars.CrLf
         f = f & ControlChars.CrLf & errmsg
         f = f & ControlChars.CrLf
-        f = f + ControlChars.CrLf & "Running: " & RENVEVIAAppName & " " & Version.GetAppVersionString(9) & " - Build " & Version.GetAppVersionString(8)
+        f = f + ControlChars.CrLf & "Running: " & AFTAppName & " " & Version.GetAppVersionString(9) & " - Build " & Version.GetAppVersionString(8)
         f = f + ControlChars.CrLf & "File Written by Build: " & BuildNumber
         ShowMessage(f, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         NewFileClose(FileNum)

@@ -341,10 +341,10 @@ NextPageGeneral:
         Dim DialogTitleCommon As String
         If FORMMDI.PrimaryWindowActive = PrimaryWindowEnum.MODEL_DATA_WINDOW Then
             DialogTitleCommon = "Save Model Data As"
-            filtertext = RENVEVIAAppName & " Input (*." & filetype & ")|" & "*." & filetype
+            filtertext = AFTAppName & " Input (*." & filetype & ")|" & "*." & filetype
         Else
             DialogTitleCommon = "Save Output As"
-            filtertext = RENVEVIAAppName & " Output (*." & filetype & ")|" & "*." & filetype
+            filtertext = AFTAppName & " Output (*." & filetype & ")|" & "*." & filetype
         End If
 
         DefaultExt = "." & filetype

@@ -26,7 +26,7 @@ Partial Module Dialog_Mod
 			formCancel = New Cancel_Form
 			''Open in non-modal mode so form does not close
 			formCancel.Show()
-			formCancel.ShowGenericMessage(RENVEVIAAppName, "Saving model. Please wait...", False)
+			formCancel.ShowGenericMessage(AFTAppName, "Saving model. Please wait...", False)
 			formCancel.BringToFront()
 		End If
 
@@ -36,9 +36,9 @@ Partial Module Dialog_Mod
 		FORMMDIControls.Enabled = False
 
 		''Disable all menus except Help in Menubar
-		RENVEVIABarEnable(FORMMDI.ts_Main, False)
+		AFTBarEnable(FORMMDI.ts_Main, False)
 		' Help stays available; only these two bars are disabled.
-		RENVEVIABarEnable(FORMMDI.tsb_Common, False)
+		AFTBarEnable(FORMMDI.tsb_Common, False)
 
 		''Disable the windows from properties
 		FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.False
@@ -61,8 +61,8 @@ Partial Module Dialog_Mod
 		''Enable any further functions
 		FORMMDIControls.Enabled = True
 
-		RENVEVIABarEnable(FORMMDI.ts_Main, True)
-		RENVEVIABarEnable(FORMMDI.tsb_Common, True)
+		AFTBarEnable(FORMMDI.ts_Main, True)
+		AFTBarEnable(FORMMDI.tsb_Common, True)
 
 		FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
 		FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
@@ -192,9 +192,9 @@ Partial Module Dialog_Mod
 				''*** Print Header Information
 				''***
 				If PulsePakMode Then
-					TempFile.WriteLine(CommonStrings.ToUpperRENVEVIA(GetAppVersionString(5)) & " " & CommonStrings.ToUpperRENVEVIA(GetAppVersionString(1)) & " PULSEPAK EDITION INPUT FILE")
+					TempFile.WriteLine(CommonStrings.ToUpperAFT(GetAppVersionString(5)) & " " & CommonStrings.ToUpperAFT(GetAppVersionString(1)) & " PULSEPAK EDITION INPUT FILE")
 				Else
-					TempFile.WriteLine(CommonStrings.ToUpperRENVEVIA(GetAppVersionString(5)) & " " & CommonStrings.ToUpperRENVEVIA(GetAppVersionString(1)) & " INPUT FILE")
+					TempFile.WriteLine(CommonStrings.ToUpperAFT(GetAppVersionString(5)) & " " & CommonStrings.ToUpperAFT(GetAppVersionString(1)) & " INPUT FILE")
 				End If
 				TempFile.WriteLine()
 				TempFile.WriteLine("[APPLICATION]")
@@ -647,7 +647,7 @@ Partial Module Dialog_Mod
 		' starts from a usable window.
 		If Not ModelFileSaveSuccessful(FilePath) Then
 			SaveProcessEnd()
-			Dim result As MsgBoxResult = ShowMessage("It appears that the file was not saved correctly. Please try saving again to prevent data loss!" & vbCrLf & "Would you like " & RENVEVIAAppName & " to attempt saving the model again?", MessageBoxButtons.YesNo, MessageBoxIcon.Error)
+			Dim result As MsgBoxResult = ShowMessage("It appears that the file was not saved correctly. Please try saving again to prevent data loss!" & vbCrLf & "Would you like " & AFTAppName & " to attempt saving the model again?", MessageBoxButtons.YesNo, MessageBoxIcon.Error)
 			If result = MsgBoxResult.Yes Then
 				' The retry runs the whole menu save again, nested inside the save that is still
 				' finishing.

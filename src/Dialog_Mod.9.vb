@@ -370,13 +370,13 @@ Partial Module Dialog_Mod
     '====================================================================================================================
 
     Friend Sub SaveOutputList(ByVal FileNum As Integer,
-                              ByVal List1 As AFTListBox)
+                              ByVal List1 As RENVEVIAListBox)
 
         With List1
 
             Dim Row As Long
-            For Row = 0 To .AFTList.Count
-                FileSystem.Print(FileNum, .AFTList(CInt(Row)))
+            For Row = 0 To .RENVEVIAList.Count
+                FileSystem.Print(FileNum, .RENVEVIAList(CInt(Row)))
             Next
             FileSystem.Print(FileNum, "")
         End With

@@ -45,13 +45,13 @@ Partial Module Dialog_Mod
 
         'DESCRIPTION:   This creates a PDF for the case of a project being printed to a PDF file.
         Dim Printout_Form As Print_Form
-        Dim PrintDiagram As RENVEVIADiagram
+        Dim PrintDiagram As AFTDiagram
         Dim e As PrintFormatProps
         Dim NumOptions As Integer
         Dim StartingYLocation As Single
         Dim ReportTitle As String
         Printout_Form = New Print_Form
-        PrintDiagram = New RENVEVIADiagram
+        PrintDiagram = New AFTDiagram
 
         e = FORMOutput.PrintFormat
         StartingYLocation = 10
@@ -61,8 +61,8 @@ Partial Module Dialog_Mod
         FORMOutput.SetupPrintFormatting()
 
         ' Set the standard custom formatting (Output Report)
-        PrintDiagram.RENVEVIACustomPagePrinting = True
-        PrintDiagram.RENVEVIACustomPrintSectionNewPage = e.PrintSectionNewPage
+        PrintDiagram.AFTCustomPagePrinting = True
+        PrintDiagram.AFTCustomPrintSectionNewPage = e.PrintSectionNewPage
 
 
         'print the select form input information as described by the PrintFormat (Option selected by user)
@@ -92,14 +92,14 @@ Partial Module Dialog_Mod
 
         ' After printing, the printed configuration is written back to slot 3, so later uses of
         ' slot 3 start with this file name and PDF export.
-        PrintDiagram.RENVEVIAPageConfiguration = PrintPageConfigs(3).Clone
-        PrintDiagram.RENVEVIAPageConfiguration.Filename = FileName
-        PrintDiagram.RENVEVIAPageConfiguration.ExportAs = ExportEnum.pdf
+        PrintDiagram.AFTPageConfiguration = PrintPageConfigs(3).Clone
+        PrintDiagram.AFTPageConfiguration.Filename = FileName
+        PrintDiagram.AFTPageConfiguration.ExportAs = ExportEnum.pdf
 
         PrintDiagram.Print()
 
         'Save Updated Printer Configurations
-        PrintPageConfigs(3) = PrintDiagram.RENVEVIAPageConfiguration.Clone
+        PrintPageConfigs(3) = PrintDiagram.AFTPageConfiguration.Clone
 
     End Sub
 
@@ -360,7 +360,7 @@ PROC_ERR:
         Dim Message As String
         Dim LocalAppVersionDisp As String
 
-        Message = "An error occurred reading file into " & RENVEVIAAppName & "."
+        Message = "An error occurred reading file into " & AFTAppName & "."
 
         Message = Message & vbNewLine & ErrLocation & "."
         Message = Message & vbNewLine & "Using " & AppName & " defaults."
@@ -368,7 +368,7 @@ PROC_ERR:
 
 
         If FileWrittenAppNumber = appNumbers.appNumberCurrent Then
-            LocalAppVersionDisp = RENVEVIAAppNameVer
+            LocalAppVersionDisp = AFTAppNameVer
         Else
             ' FileWrittenVer is formatted with the current culture, so 9.0 shows as "9", and 10.5
             ' shows as "10,5" under a comma-decimal culture.
@@ -683,7 +683,7 @@ PROC_ERR:
             ' character with the text CommonStrings.AFTtoAsc gives for it. The lock therefore sits
             ' beside the model, where anyone opening the same path will find it. Empty and
             ' untitled names give "".
-            If (filename <> "" And Not CommonStrings.ToUpperRENVEVIA(filename) = "UNTITLED") Then
+            If (filename <> "" And Not CommonStrings.ToUpperAFT(filename) = "UNTITLED") Then
                 ' With no dot, LastIndexOf returns -1, Substring throws, and the catch returns "".
                 ' For example, "C:\m\pipe.aro" becomes "C:\m\pipe." followed by the three
                 ' converted characters.
@@ -720,7 +720,7 @@ PROC_ERR:
 
             ' Locking is skipped when this session already holds the lock for this path, when the
             ' model is untitled, or when the path has no dot to build a lock name from.
-            If (ProjectPathNamePrev = ProjectPathName Or (CommonStrings.ToUpperRENVEVIA(ProjectPathName) = "UNTITLED") Or Not ProjectPathName.Contains(".")) Then
+            If (ProjectPathNamePrev = ProjectPathName Or (CommonStrings.ToUpperAFT(ProjectPathName) = "UNTITLED") Or Not ProjectPathName.Contains(".")) Then
                 'new file or file being editing again, dont lock
             Else
                 ' did the project path name previously change? if so unlock previous project path name

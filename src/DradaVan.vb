@@ -726,11 +726,11 @@ Public Class DradaVan
 
                 Case C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
                     e.Style.ImageAlign = C1.Win.C1FlexGrid.ImageAlignEnum.CenterCenter
-                    e.Image = My.Resources.renvevia16_GridImageRadioTrue
+                    e.Image = My.Resources.aft16_GridImageRadioTrue
                     e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.Content) 'Draw Checked Check Image
                 Case C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexUnchecked
                     e.Style.ImageAlign = C1.Win.C1FlexGrid.ImageAlignEnum.CenterCenter
-                    e.Image = My.Resources.renvevia16_GridImageRadioFalse
+                    e.Image = My.Resources.aft16_GridImageRadioFalse
                     e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.Content) 'Draw UnChecked Check Image
             End Select
 
@@ -1059,7 +1059,7 @@ Public Class DradaVan
         ' cellCount includes every selected cell. The min, max, sum and average use only the cells
         ' whose text parses as a Double in the current culture. When none parse, "-" is shown, so
         ' the infinities never reach the display.
-        For Each cell In SelectedCells
+        For Each cell As Tuple(Of Integer, Integer) In SelectedCells
             Dim currentVal As Double
             If Double.TryParse(Item(cell.Item1, cell.Item2), currentVal) Then
                 countSelection += 1

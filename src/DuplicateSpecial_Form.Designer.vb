@@ -19,7 +19,7 @@ Partial Class DuplicateSpecial_Form
 		End If
 		MyBase.Dispose(Disposing)
 	End Sub
-	Public WithEvents CMB_Increment As AFTComboBox
+	Public WithEvents CMB_Increment As RENVEVIAComboBox
 	Public WithEvents CHK_CreateGroup As System.Windows.Forms.CheckBox
 	Public WithEvents CHK_KeepLinkBasis As System.Windows.Forms.CheckBox
 	Public WithEvents CHK_ClearConstraints As System.Windows.Forms.CheckBox
@@ -50,7 +50,7 @@ Partial Class DuplicateSpecial_Form
         Me.CHK_LinkVariables = New System.Windows.Forms.CheckBox()
         Me.CHK_DuplicateGoals = New System.Windows.Forms.CheckBox()
         Me.CHK_CopyLayerSettings = New System.Windows.Forms.CheckBox()
-        Me.CMB_Increment = New AFTComboBox()
+        Me.CMB_Increment = New RENVEVIAComboBox()
         Me.SuspendLayout()
         '
         'CHK_CreateGroup

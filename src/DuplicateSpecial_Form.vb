@@ -38,7 +38,7 @@ Friend Class DuplicateSpecial_Form
     ''' </summary>
     Private Sub CMB_Increment_Leave(eventSender As Object, eventArgs As EventArgs) Handles CMB_Increment.Leave
 
-        Dim sender As AFTComboBox = CMB_Increment
+        Dim sender As RENVEVIAComboBox = CMB_Increment
         'enforce numerical value
         If CommonNumbers.CLong(sender.Text) <> 0 Then
             sender.Tag = sender.Text
@@ -148,7 +148,7 @@ Friend Class DuplicateSpecial_Form
         End If
 	End Sub
 	Private Sub CHK_Increment_CheckStateChanged(eventSender As Object, eventArgs As EventArgs) Handles CHK_Increment.CheckStateChanged
-        Dim sender As AFTComboBox = CMB_Increment
+        Dim sender As RENVEVIAComboBox = CMB_Increment
 
         ' Only duplication mode reacts. In renumber mode the box is hidden and the combo keeps its
         ' list selection.
@@ -563,25 +563,25 @@ Friend Class DuplicateSpecial_Form
     End Sub
 
     Private Sub LoadComboBoxNumbers()
-        Dim sender As AFTComboBox = CMB_Increment
+        Dim sender As RENVEVIAComboBox = CMB_Increment
 
         With sender
             .BindStart()
 
             ' Only renumbering offers 1, which shifts every later list index by one.
             If mvarFormUsage = formusageEnum.FormUsageIncrementPipeJct Then
-                .AFTListAdd("1", -1)
+                .RENVEVIAListAdd("1", -1)
             End If
-            .AFTListAdd("10", -1)
-            .AFTListAdd("20", -1)
-            .AFTListAdd("50", -1)
-            .AFTListAdd("100", -1)
-            .AFTListAdd("200", -1)
-            .AFTListAdd("500", -1)
-            .AFTListAdd("1000", -1)
-            .AFTListAdd("2000", -1)
-            .AFTListAdd("5000", -1)
-            .AFTListAdd("10000", -1)
+            .RENVEVIAListAdd("10", -1)
+            .RENVEVIAListAdd("20", -1)
+            .RENVEVIAListAdd("50", -1)
+            .RENVEVIAListAdd("100", -1)
+            .RENVEVIAListAdd("200", -1)
+            .RENVEVIAListAdd("500", -1)
+            .RENVEVIAListAdd("1000", -1)
+            .RENVEVIAListAdd("2000", -1)
+            .RENVEVIAListAdd("5000", -1)
+            .RENVEVIAListAdd("10000", -1)
 
             .BindEnd() 'if a data, this ends binding and enables data change event
 

@@ -1,5 +1,5 @@
 Imports DevExpress.XtraEditors
-Imports TransientEventMod
+Imports CodeBase.TransientEventMod
 
 Friend Class EventPanel_UC
 

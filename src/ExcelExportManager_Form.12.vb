@@ -18,7 +18,7 @@ Partial Friend Class ExcelExportManager_Form
                 GlobalDeclarations.ExcelExportMgr.WorkBookPathName = LocalWorkbookPathName
             Case OPT_CurrentlyOpen.Checked
                 GlobalDeclarations.ExcelExportMgr.FileLocationType = ExcelExportManager.FileLocationTypeEnum.CurrentlyOpen
-                GlobalDeclarations.ExcelExportMgr.WorkBookPathName = CMB_ExistingInstance.AFTListSelectedNameText
+                GlobalDeclarations.ExcelExportMgr.WorkBookPathName = CMB_ExistingInstance.RENVEVIAListSelectedNameText
         End Select
 
         ' Row 0 never holds an export item; loading only appends rows after it.

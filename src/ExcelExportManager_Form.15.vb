@@ -444,7 +444,7 @@ Partial Class ExcelExportManager_Form
                         ' Only the file name is shown, trimmed with a limit of 58 characters.
                         LBL_WorkbookPath.Text = CommonFiles.TrimFileName(System.IO.Path.GetFileName(LocalWorkbookPathName), 58)
                     Else
-                        For Each item As RENVEVIAListItem In CMB_ExistingInstance.Items
+                        For Each item As AFTListItem In CMB_ExistingInstance.Items
                             If (item.Name = ExcelExportMgr.WorkBookPathName) Then
                                 LBL_WorkbookPath.Text = "No Workbook Selected"
                             Else

@@ -30,7 +30,6 @@ Partial Class ExcelExportManager_Form
     Public WithEvents LBL_ReadOnly As Label
 
 #Region "Varaiables"
-	Private Property SplitterRatio As Double
 #End Region
 
 #Region "Initial"

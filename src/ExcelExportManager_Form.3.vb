@@ -20,8 +20,6 @@ Partial Friend Class ExcelExportManager_Form
 
 #Region "Properties"
 
-    Private Property SplitterRatio As Double
-
 #End Region
 
 #Region "Private Functions"

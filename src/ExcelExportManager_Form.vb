@@ -27,7 +27,7 @@ Partial Class ExcelExportManager_Form
     Friend WithEvents FRM_AllNoneInvert As Panel
     Friend WithEvents OPT_PreviouslySaved As RadioButton
     Friend WithEvents OPT_CurrentlyOpen As RadioButton
-    Friend WithEvents CMB_ExistingInstance As AFTComboBox
+    Friend WithEvents CMB_ExistingInstance As RENVEVIAComboBox
     Friend WithEvents CHK_AutoExportAfterRun As CheckBox
     Friend WithEvents LBL_StarInfo As Label
 

@@ -15,7 +15,7 @@ Imports System.Drawing.Drawing2D
 Imports C1.C1Excel
 Imports System.Drawing.Imaging
 Imports System.Web
-Imports ComponentData
+Imports CodeBase.ComponentData
 Imports System.Drawing.Printing
 Imports VBDrawTools
 Imports System.Reflection

@@ -346,7 +346,7 @@ GetDefaults:
             Exit Sub
         ElseIf LineTerm > 0 Then 'save window positions on exit
             ' Any value other than TRUE, including a malformed one, clears the save-on-exit check.
-            If ToUpperRENVEVIA(InputLine) = "TRUE" Then
+            If ToUpperAFT(InputLine) = "TRUE" Then
                 FORMMenus.TB_ARRANGE_PRIMARY_SAVEWINDOWPOSITIONSONEXIT.Checked = True
             Else
                 FORMMenus.TB_ARRANGE_PRIMARY_SAVEWINDOWPOSITIONSONEXIT.Checked = False

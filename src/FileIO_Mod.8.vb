@@ -270,15 +270,15 @@ BeginPrefRead:
                 If .HelpTopic = HelpSource.HelpEnum.Unassigned Then .HelpTopic = HelpSource.HelpEnum.Database_Manager
                 ' Adds a blank separator when the list already holds lines.
                 If .LST_Info.Items.Count > 0 Then
-                    .LST_Info.AFTListAdd(" ")
+                    .LST_Info.RENVEVIAListAdd(" ")
                 End If
                 .LST_Info.BindStart()
-                .LST_Info.AFTListAdd("These libraries were not found in your available library list and were added.")
-                .LST_Info.AFTListAdd("Choose Library Manager from the Library menu to add, remove or modify ")
-                .LST_Info.AFTListAdd("available or connected libraries.")
-                .LST_Info.AFTListAdd(" ")
+                .LST_Info.RENVEVIAListAdd("These libraries were not found in your available library list and were added.")
+                .LST_Info.RENVEVIAListAdd("Choose Library Manager from the Library menu to add, remove or modify ")
+                .LST_Info.RENVEVIAListAdd("available or connected libraries.")
+                .LST_Info.RENVEVIAListAdd(" ")
                 For i2 = 1 To fileCount
-                    .LST_Info.AFTListAdd(files2AddDescription(i2) & " (" & files2AddPath(i2) & ")")
+                    .LST_Info.RENVEVIAListAdd(files2AddDescription(i2) & " (" & files2AddPath(i2) & ")")
                 Next
                 .LST_Info.BindEnd()
                 .ShowData(0, 0, True)
@@ -345,7 +345,7 @@ dbreaderror:
 
         For DataCount = 1 To 29
             With ToolboxData(DataCount)
-                If .AFTPosition = 0 Then
+                If .RENVEVIAPosition = 0 Then
                 Else
                 End If
             End With
@@ -522,7 +522,7 @@ dbreaderror:
         'Count the number visible and not visible
         For DataCount = 1 To 29
             If Not (ToolboxData(DataCount).Position > -990) Then
-                If ToolboxData(DataCount).AFTPosition > 0 Then
+                If ToolboxData(DataCount).RENVEVIAPosition > 0 Then
                     numused = numused + 1
                 Else
                     notused = notused + 1

@@ -22,7 +22,7 @@ Partial Class FindWkspcObjects_Form
     Public WithEvents BTN_ClearBookmarks As System.Windows.Forms.Button
     Public WithEvents BTN_DelBookmark As System.Windows.Forms.Button
     Public WithEvents BTN_AddBookmark As System.Windows.Forms.Button
-    Public WithEvents LST_Bookmarks As CodeBase.AFTListBox
+    Public WithEvents LST_Bookmarks As CodeBase.RENVEVIAListBox
     Public WithEvents FRM_Bookmarks As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_Number As System.Windows.Forms.TextBox
@@ -30,12 +30,12 @@ Partial Class FindWkspcObjects_Form
     Public WithEvents OPT_Type_Pipe As System.Windows.Forms.RadioButton
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Find As System.Windows.Forms.Button
-    Public WithEvents LST_Pipes As CodeBase.AFTListBox
-    Public WithEvents LST_Junctions As CodeBase.AFTListBox
+    Public WithEvents LST_Pipes As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_Junctions As CodeBase.RENVEVIAListBox
     Public WithEvents OPT_Filter_ShowAll As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Filter_Undefined As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Filter_SpecialConditions As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_JunctionTypes As CodeBase.AFTComboBox
+    Public WithEvents CMB_JunctionTypes As CodeBase.RENVEVIAComboBox
     Public WithEvents LBL_Junction As System.Windows.Forms.Label
     Public WithEvents LBL_Pipe As System.Windows.Forms.Label
     Public WithEvents FRM_Search As System.Windows.Forms.GroupBox
@@ -50,7 +50,7 @@ Partial Class FindWkspcObjects_Form
         Me.BTN_ClearBookmarks = New System.Windows.Forms.Button()
         Me.BTN_DelBookmark = New System.Windows.Forms.Button()
         Me.BTN_AddBookmark = New System.Windows.Forms.Button()
-        Me.LST_Bookmarks = New CodeBase.AFTListBox()
+        Me.LST_Bookmarks = New CodeBase.RENVEVIAListBox()
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.TXT_Number = New System.Windows.Forms.TextBox()
         Me.OPT_Type_Junction = New System.Windows.Forms.RadioButton()
@@ -58,12 +58,12 @@ Partial Class FindWkspcObjects_Form
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_Find = New System.Windows.Forms.Button()
         Me.FRM_Search = New System.Windows.Forms.GroupBox()
-        Me.LST_Pipes = New CodeBase.AFTListBox()
-        Me.LST_Junctions = New CodeBase.AFTListBox()
+        Me.LST_Pipes = New CodeBase.RENVEVIAListBox()
+        Me.LST_Junctions = New CodeBase.RENVEVIAListBox()
         Me.OPT_Filter_ShowAll = New System.Windows.Forms.RadioButton()
         Me.OPT_Filter_Undefined = New System.Windows.Forms.RadioButton()
         Me.OPT_Filter_SpecialConditions = New System.Windows.Forms.RadioButton()
-        Me.CMB_JunctionTypes = New CodeBase.AFTComboBox()
+        Me.CMB_JunctionTypes = New CodeBase.RENVEVIAComboBox()
         Me.LBL_Junction = New System.Windows.Forms.Label()
         Me.LBL_Pipe = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()

@@ -99,7 +99,7 @@ Friend Class FindWkspcObjects_Form
 		End Select
 
         ComponentData.Bookmarks.FillBookmarkList(LST_Bookmarks)
-		LST_Bookmarks.SelectedIndex = LST_Bookmarks.AFTList.Count - 1
+		LST_Bookmarks.SelectedIndex = LST_Bookmarks.RENVEVIAList.Count - 1
 		' Add stays disabled until a list pick or a keystroke in the number box enables it again.
 		BTN_AddBookmark.Enabled = False
 		
@@ -135,11 +135,11 @@ Friend Class FindWkspcObjects_Form
             ' With no selection nothing is removed.
             If .SelectedIndex < 0 Then Exit Sub
 
-            ComponentData.Bookmarks.RemoveBookmark(LST_Bookmarks.AFTListSelectedValue, 0)
+            ComponentData.Bookmarks.RemoveBookmark(LST_Bookmarks.RENVEVIAListSelectedValue, 0)
         End With
         ComponentData.Bookmarks.FillBookmarkList(LST_Bookmarks)
         BTN_DelBookmark.Enabled = False
-        If LST_Bookmarks.AFTList.Count = 0 Then
+        If LST_Bookmarks.RENVEVIAList.Count = 0 Then
             BTN_ClearBookmarks.Enabled = False
         End If
 
@@ -226,7 +226,7 @@ Friend Class FindWkspcObjects_Form
 	
 	Private Sub CMB_JunctionTypes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_JunctionTypes.SelectedIndexChanged
 		
-        Dim jType As Integer = CMB_JunctionTypes.AFTListSelectedValue
+        Dim jType As Integer = CMB_JunctionTypes.RENVEVIAListSelectedValue
 
 		' Both branches reload the junctions and then rebuild both lists; the two calls differ
 		' only in their last argument.
@@ -293,13 +293,13 @@ Friend Class FindWkspcObjects_Form
         LoadListBoxes()
 
         ' Pipes are preferred when any exist; otherwise the dialog starts on junctions.
-        If LST_Pipes.AFTList.Count > 0 Then
+        If LST_Pipes.RENVEVIAList.Count > 0 Then
             OPT_Type_Pipe.Checked = True
             LST_Pipes.SelectedIndex = 0
             TXT_Number.Focus()
             LST_Junctions.SelectedItems.Clear()
             LST_Junctions.SelectedIndex = -1
-        ElseIf LST_Junctions.AFTList.Count > 0 Then
+        ElseIf LST_Junctions.RENVEVIAList.Count > 0 Then
             OPT_Type_Junction.Checked = True
             LST_Junctions.SelectedIndex = 0
         End If
@@ -359,14 +359,14 @@ Friend Class FindWkspcObjects_Form
 					Case 0 '       ' SHOW ALL PIPES
 						' Entries are "number<Tab>name". FindTextBeforeTab depends on this layout
 						' to recover the number when a list row is picked.
-						.AFTListAdd(ToSTR(Pipe_tag(index)) & vbTab & PipeObj(pindex).Name, -1)
+						.RENVEVIAListAdd(ToSTR(Pipe_tag(index)) & vbTab & PipeObj(pindex).Name, -1)
 					Case 1 '       ' SHOW ONLY UNDEFINED
 						If Not PipeObj(pindex).Defined Then
-							.AFTListAdd(ToSTR(Pipe_tag(index)) & vbTab & PipeObj(pindex).Name, -1)
+							.RENVEVIAListAdd(ToSTR(Pipe_tag(index)) & vbTab & PipeObj(pindex).Name, -1)
 						End If
 					Case 2 '       ' SHOW PIPES WITH SPECIAL CONDITIONS
 						If PipeObj(pindex).SpecialCondition > 0 Then
-							.AFTListAdd(ToSTR(Pipe_tag(index)) & vbTab & PipeObj(pindex).Name, -1)
+							.RENVEVIAListAdd(ToSTR(Pipe_tag(index)) & vbTab & PipeObj(pindex).Name, -1)
 						End If
 				End Select
 			Next index
@@ -379,7 +379,7 @@ Friend Class FindWkspcObjects_Form
             For index = 1 To MaxJctIndex
                 jctIndex = JctIndexFromTag(Jct_tag(index))
                 'IF JUNCTION TYPE IS IN COMBO, THEN ADD TO TEXT STRING
-                If CMB_JunctionTypes.AFTListSelectedValue = JctObj(jctIndex).JctType Or CMB_JunctionTypes.AFTListSelectedValue = 0 Then
+                If CMB_JunctionTypes.RENVEVIAListSelectedValue = JctObj(jctIndex).JctType Or CMB_JunctionTypes.RENVEVIAListSelectedValue = 0 Then
 
                     Select Case DisplayType
                         Case 0, 3
@@ -388,19 +388,19 @@ Friend Class FindWkspcObjects_Form
                             ' from it, so a junction still named after its type does not show the
                             ' type twice.
                             If JctObj(jctIndex).Name <> ComponentData.JunctionTypeText(JctObj(jctIndex).JctType) Then TextString = TextString & " " & AddParen(ComponentData.JunctionTypeText(JctObj(jctIndex).JctType), False)
-                            .AFTListAdd(TextString, -1)
+                            .RENVEVIAListAdd(TextString, -1)
                         Case 1
                             If Not JctObj(jctIndex).Defined Then
                                 TextString = ToSTR(Jct_tag(index)) & vbTab & JctObj(jctIndex).Name
                                 If JctObj(jctIndex).Name <> ComponentData.JunctionTypeText(JctObj(jctIndex).JctType) Then TextString = TextString & " " & AddParen(ComponentData.JunctionTypeText(JctObj(jctIndex).JctType), False)
-                                .AFTListAdd(TextString, -1)
+                                .RENVEVIAListAdd(TextString, -1)
                             End If
 
                         Case 2
                             If JctObj(jctIndex).SpecialCondition > 0 Then
                                 TextString = ToSTR(Jct_tag(index)) & vbTab & JctObj(jctIndex).Name
                                 If JctObj(jctIndex).Name <> ComponentData.JunctionTypeText(JctObj(jctIndex).JctType) Then TextString = TextString & " " & AddParen(ComponentData.JunctionTypeText(JctObj(jctIndex).JctType), False)
-                                .AFTListAdd(TextString, -1)
+                                .RENVEVIAListAdd(TextString, -1)
                             End If
                     End Select
                 End If

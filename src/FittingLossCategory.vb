@@ -14,7 +14,7 @@ Friend Class FittingLossCategory
     Private mvarNumLossArrays As Integer
     Private mvarLossIndex() As DynamicArray
 
-    Friend Sub FillLossCombo(ByRef LocalCombo As AFTComboBox, Optional ByRef ShowSourceLetter As Boolean = True)
+    Friend Sub FillLossCombo(ByRef LocalCombo As RENVEVIAComboBox, Optional ByRef ShowSourceLetter As Boolean = True)
         Dim i, j, k, ArrayNum, LossIndex As Integer
         Dim DisplayName As String
         Dim LocalItem As FittingLossItem
@@ -38,7 +38,7 @@ Friend Class FittingLossCategory
                         DisplayName = LocalItem.GetDisplayName(2, ShowSourceLetter)
                         ' The item data is the manager's list index, so the combo lists items in
                         ' type and subtype order rather than list order.
-                        .AFTListAdd(DisplayName, LossIndex)
+                        .RENVEVIAListAdd(DisplayName, LossIndex)
                     Next k
                 Next j
             Next i
@@ -190,7 +190,7 @@ Friend Class FittingLossCategory
         ReDim Preserve mvarLossItemIndex(mvarCount)
     End Sub
 
-    Friend Sub FillGeometryComboForCategory(ByRef LocalCombo As AFTComboBox, Optional ByRef ShowAll As Boolean = False)
+    Friend Sub FillGeometryComboForCategory(ByRef LocalCombo As RENVEVIAComboBox, Optional ByRef ShowAll As Boolean = False)
         Dim LocalGeometry As FittingLossItem.addlossGeometryEnum
 
         If EXE_Mode Then On Error Resume Next
@@ -201,40 +201,40 @@ Friend Class FittingLossCategory
                 ' The enum value is both the text lookup and the item data, covering None through
                 ' 9 inclusive.
                 For LocalGeometry = FittingLossItem.addlossGeometryEnum.addlossGeometryNone To 9
-                    .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(LocalGeometry), LocalGeometry)
+                    .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(LocalGeometry), LocalGeometry)
                 Next LocalGeometry
             Else
                 'Fill combo according to category.
-                .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryNone), 0)
+                .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryNone), 0)
 
                 ' The item data below is a literal number and must equal the enum value used for
                 ' the same geometry in the ShowAll branch. Categories not listed, such as flanges,
                 ' get only the None entry.
                 Select Case CategoryType
                     Case FittingLossItem.addlossCatEnum.addlossCatElbow
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAngle), 1)
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryPipeSize), 9)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAngle), 1)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryPipeSize), 9)
                     Case FittingLossItem.addlossCatEnum.addlossCatValve
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAngle), 1)
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryPctOpen), 2)
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryL_D), 4)
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryPipeSize), 9)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAngle), 1)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryPctOpen), 2)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryL_D), 4)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryPipeSize), 9)
                     Case FittingLossItem.addlossCatEnum.addlossCatChkValve
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAngle), 1)
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryPipeSize), 9)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAngle), 1)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryPipeSize), 9)
                     Case FittingLossItem.addlossCatEnum.addlossCatOrifice
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAreaRatio), 3)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAreaRatio), 3)
                     Case FittingLossItem.addlossCatEnum.addlossCatEntExit
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryR_D), 5)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryR_D), 5)
                     Case FittingLossItem.addlossCatEnum.addlossCatOther
-                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAreaRatio), 3)
+                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(FittingLossItem.addlossGeometryEnum.addlossGeometryAreaRatio), 3)
                 End Select
             End If
 
             .BindEnd()
 
             'Make selection.
-            If .AFTList.Count > 0 Then .SelectedItem = .AFTList(0)
+            If .RENVEVIAList.Count > 0 Then .SelectedItem = .RENVEVIAList(0)
         End With
 
     End Sub
@@ -377,7 +377,7 @@ Friend Class FittingLossCategory
     ''' skipped but keep their numbers. LocalType must be 1 to NumTypes, and the grouping is not
     ''' built here.
     ''' </summary>
-    Friend Function FillLossSubTypeCombo(ByRef LocalCombo As AFTComboBox, ByRef LocalType As Integer, ByRef AddNoneText As Boolean)
+    Friend Function FillLossSubTypeCombo(ByRef LocalCombo As RENVEVIAComboBox, ByRef LocalType As Integer, ByRef AddNoneText As Boolean)
         Dim i As Integer
         Dim DisplayName As String
 
@@ -385,17 +385,17 @@ Friend Class FittingLossCategory
 
         With LocalCombo
             .BindStart()
-            If AddNoneText Then .AFTListAdd("None", 0)
+            If AddNoneText Then .RENVEVIAListAdd("None", 0)
 
             For i = 1 To mvarNumSubTypes(LocalType)
                 DisplayName = mvarSubTypeName(LocalType, i)
-                If EmptyString(DisplayName) = False Then .AFTListAdd(DisplayName, i)
+                If EmptyString(DisplayName) = False Then .RENVEVIAListAdd(DisplayName, i)
             Next i
 
             .BindEnd()
 
             'Make selection.
-            If .AFTList.Count > 0 Then .SelectedItem = .AFTList(0)
+            If .RENVEVIAList.Count > 0 Then .SelectedItem = .RENVEVIAList(0)
         End With
 
     End Function
@@ -457,19 +457,19 @@ Friend Class FittingLossCategory
     ''' The item data is the type number, with 0 for All Types. The grouping is not built here, so
     ''' call SetTypeInfo first.
     ''' </summary>
-    Friend Sub FillLossTypeCombo(ByRef LocalCombo As AFTComboBox, ByRef AddAllText As Boolean)
+    Friend Sub FillLossTypeCombo(ByRef LocalCombo As RENVEVIAComboBox, ByRef AddAllText As Boolean)
         Dim i As Integer
 
         With LocalCombo
             .BindStart()
-            If AddAllText Then .AFTListAdd("All Types", 0)
+            If AddAllText Then .RENVEVIAListAdd("All Types", 0)
 
             For i = 1 To mvarNumTypes
-                .AFTListAdd(mvarTypeName(i), i)
+                .RENVEVIAListAdd(mvarTypeName(i), i)
             Next i
 
             'add a generic name if there are no items
-            If .AFTList.Count = 0 Then .AFTListAdd("User Type", 0)
+            If .RENVEVIAList.Count = 0 Then .RENVEVIAListAdd("User Type", 0)
 
             .BindEnd()
         End With

@@ -129,7 +129,7 @@ Module Fluid_Mod
         End Select
     End Function
 
-    Public Sub Load_WaspSedimentationType_Text(ByRef LocalCombo As AFTComboBox)
+    Public Sub Load_WaspSedimentationType_Text(ByRef LocalCombo As RENVEVIAComboBox)
         Dim LocalIndex As WaspSedimentationVelocityModel
 
         With LocalCombo
@@ -137,7 +137,7 @@ Module Fluid_Mod
             ' Every enum member is listed, so a new member needs a case in
             ' WaspSedimentationTypeText or it shows with no text.
             For Each LocalIndex In [Enum].GetValues(GetType(WaspSedimentationVelocityModel))
-                .AFTListAdd(WaspSedimentationTypeText(LocalIndex), LocalIndex)
+                .RENVEVIAListAdd(WaspSedimentationTypeText(LocalIndex), LocalIndex)
             Next LocalIndex
             .BindEnd()
         End With
@@ -157,7 +157,7 @@ Module Fluid_Mod
 
     End Function
 
-    Public Sub Load_WaspGradientCalcType_Text(ByRef LocalCombo As AFTComboBox)
+    Public Sub Load_WaspGradientCalcType_Text(ByRef LocalCombo As RENVEVIAComboBox)
         Dim LocalIndex As WaspGradientCalcMethod
 
         With LocalCombo
@@ -165,7 +165,7 @@ Module Fluid_Mod
             ' Every enum member is listed, so a new member needs a case in
             ' WaspGradientCalcTypeText.
             For Each LocalIndex In [Enum].GetValues(GetType(WaspGradientCalcMethod))
-                .AFTListAdd(WaspGradientCalcTypeText(LocalIndex), LocalIndex)
+                .RENVEVIAListAdd(WaspGradientCalcTypeText(LocalIndex), LocalIndex)
             Next LocalIndex
             .BindEnd()
         End With
@@ -186,14 +186,14 @@ Module Fluid_Mod
 
     End Function
 
-    Public Sub Load_WaspViscosityType_Text(ByRef LocalCombo As AFTComboBox)
+    Public Sub Load_WaspViscosityType_Text(ByRef LocalCombo As RENVEVIAComboBox)
         Dim LocalIndex As WaspViscType
 
         With LocalCombo
             .BindStart()
             ' Every enum member is listed, so a new member needs a case in WaspViscosityTypeText.
             For Each LocalIndex In [Enum].GetValues(GetType(WaspViscType))
-                .AFTListAdd(WaspViscosityTypeText(LocalIndex), LocalIndex)
+                .RENVEVIAListAdd(WaspViscosityTypeText(LocalIndex), LocalIndex)
             Next LocalIndex
             .BindEnd()
         End With
@@ -1176,12 +1176,12 @@ NoMixtures:
                 ' appear more than once.
                 If ToUpperAFT(.Items(Offset).Text).IndexOf(SName) >= 0 Then
                     Cnt = Cnt + 1
-                    PropForm.AFTListAdd(.Items(Offset).Text, SysPropGetIR(.Items(Offset).Tag))
+                    PropForm.RENVEVIAListAdd(.Items(Offset).Text, SysPropGetIR(.Items(Offset).Tag))
                 Else
                     For ColumnCnt = 1 To .Columns.Count - 1
                         If ToUpperAFT(.Items(Offset).SubItems(ColumnCnt).Text).IndexOf(ToUpperAFT(SName)) >= 0 Then
                             Cnt = Cnt + 1
-                            PropForm.AFTListAdd(.Items(Offset).SubItems(ColumnCnt).Text & " (" & .Items(Offset).Text & ")", SysPropGetIR(.Items(Offset).Tag))
+                            PropForm.RENVEVIAListAdd(.Items(Offset).SubItems(ColumnCnt).Text & " (" & .Items(Offset).Text & ")", SysPropGetIR(.Items(Offset).Tag))
                         End If
                     Next ColumnCnt
                 End If

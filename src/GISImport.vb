@@ -336,7 +336,7 @@ Module GISImport
                 PipeObj(NewPipeIndex).Number = NewPipeNumber
                 ' This back-reference from the diagram link to its Pipe_Cls is what the later With
                 ' GoPipeObject.RENVEVIAPipe block relies on to reach the new pipe.
-                PipeObj(NewPipeIndex).GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+                PipeObj(NewPipeIndex).GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
                 FORMWorkspace.DiagramWS.AllowSelect = False
                 Dim GoPipeObject = PipeObj(MaxPipeIndex).GoPipe
                 FORMWorkspace.DiagramWS.Document.Add(GoPipeObject)
@@ -365,7 +365,7 @@ Module GISImport
                 ' cleared again once its label is updated.
                 FORMWorkspace.DiagramWS.Selection.Add(GoPipeObject)
 
-                With GoPipeObject.RENVEVIAPipe
+                With GoPipeObject.AFTPipe
                     'Place Attributes
                     If EGISWrapperPipes.GetSelectedLabelIndex <> -1 Then
                         Dim ConvertedData As Object = Nothing
@@ -662,7 +662,7 @@ Module GISImport
         CancelForm.Show()
         ' The message form is shown before the delete so the user sees progress while the
         ' workspace is cleared.
-        CancelForm.ShowGenericMessage(RENVEVIAAppName, "Clearing import components from file. Please wait...", False)
+        CancelForm.ShowGenericMessage(AFTAppName, "Clearing import components from file. Please wait...", False)
         FORMWorkspace.SelectAll()
         FORMMDI.MNU_EditDelete()
         ' The view first zooms to fit the now-cleared workspace, then zooms to 100.

@@ -47,7 +47,7 @@ Partial Class GSCMgr_Form
         Me.LBL_Goals = New System.Windows.Forms.Label
         Me.TAB_TransientTables = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
-        Me.BTN_EditScaleGrid = New CodeBase.RENVEVIAButtonSplit
+        Me.BTN_EditScaleGrid = New CodeBase.AFTButtonSplit
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mVariables = New System.Windows.Forms.ToolStripMenuItem
         Me.mGoals = New System.Windows.Forms.ToolStripMenuItem
@@ -119,7 +119,7 @@ Partial Class GSCMgr_Form
         Me.LBL_ReadOnly = New System.Windows.Forms.Label
         Me.CMB_VariableEditor = New System.Windows.Forms.ComboBox
         Me.CMB_GoalEditor = New System.Windows.Forms.ComboBox
-        Me.BTN_SameAsParent = New CodeBase.RENVEVIAButtonSplit
+        Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit
         CType(Me.TAB_Specs, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TAB_Specs.SuspendLayout()
         Me.TAB_Variables.SuspendLayout()
@@ -293,7 +293,7 @@ Partial Class GSCMgr_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(724, 483)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -308,7 +308,7 @@ Partial Class GSCMgr_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(836, 483)
         Me.BTN_Help.Name = "BTN_Help"
@@ -323,7 +323,7 @@ Partial Class GSCMgr_Form
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(619, 483)
         Me.BTN_OK.Name = "BTN_OK"
@@ -791,7 +791,7 @@ Partial Class GSCMgr_Form
         'BTN_EditScaleGrid
         '
         Me.BTN_EditScaleGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditScaleGrid.Image = My.Resources.Resources.renvevia16_Datasheet_Edit
+        Me.BTN_EditScaleGrid.Image = My.Resources.Resources.aft16_Datasheet_Edit
         Me.BTN_EditScaleGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditScaleGrid.Location = New System.Drawing.Point(650, 14)
         Me.BTN_EditScaleGrid.Name = "BTN_EditScaleGrid"
@@ -810,14 +810,14 @@ Partial Class GSCMgr_Form
         '
         'mVariables
         '
-        Me.mVariables.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mVariables.Image = My.Resources.Resources.aft16_Paste
         Me.mVariables.Name = "mVariables"
         Me.mVariables.Size = New System.Drawing.Size(172, 22)
         Me.mVariables.Text = "Variables"
         '
         'mGoals
         '
-        Me.mGoals.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mGoals.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mGoals.Name = "mGoals"
         Me.mGoals.Size = New System.Drawing.Size(172, 22)
         Me.mGoals.Text = "Goals"
@@ -830,7 +830,7 @@ Partial Class GSCMgr_Form
         '
         'mAllParameters
         '
-        Me.mAllParameters.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mAllParameters.Image = My.Resources.Resources.aft16_Copy
         Me.mAllParameters.Name = "mAllParameters"
         Me.mAllParameters.Size = New System.Drawing.Size(172, 22)
         Me.mAllParameters.Text = "All Parameters"
@@ -1720,7 +1720,7 @@ Partial Class GSCMgr_Form
         'BTN_SameAsParent
         '
         Me.BTN_SameAsParent.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SameAsParent.Location = New System.Drawing.Point(9, 485)
         Me.BTN_SameAsParent.Name = "BTN_SameAsParent"

@@ -344,7 +344,7 @@ Partial Class GSCMgr_Form
         With CMB_GoalSeekingMethod
 
             ' Any value other than 0 or 1 leaves the beta controls unchanged.
-            Select Case .AFTListSelectedValue
+            Select Case .RENVEVIAListSelectedValue
                 Case 0
                     EnableTextBox(TXT_BetaInitial, False, True, True)
                     LBL_BetaInitial.Enabled = False

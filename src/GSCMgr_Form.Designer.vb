@@ -34,7 +34,7 @@ Partial Class GSCMgr_Form
     Public WithEvents LBL_VariableInfo As Windows.Forms.Label
     Public WithEvents LBL_Variables As Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As Windows.Forms.Panel
-    Public WithEvents TAB_Variables As AFTTabPage
+    Public WithEvents TAB_Variables As RENVEVIATabPage
     Public WithEvents OPT_DisplayGoals_Selected As Windows.Forms.RadioButton
     Public WithEvents OPT_DisplayGoals_All As Windows.Forms.RadioButton
     Public WithEvents BTN_DuplicateGoal As Windows.Forms.Button
@@ -48,9 +48,9 @@ Partial Class GSCMgr_Form
     Public WithEvents LBL_GoalInfo As Windows.Forms.Label
     Public WithEvents LBL_Goals As Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As Windows.Forms.Panel
-    Public WithEvents TAB_Goals As AFTTabPage
+    Public WithEvents TAB_Goals As RENVEVIATabPage
     Public WithEvents BTN_AddScaleTable As Windows.Forms.Button
-    Public WithEvents CMB_ScaleTableUnits As AFTComboBox
+    Public WithEvents CMB_ScaleTableUnits As RENVEVIAComboBox
     Public WithEvents BTN_DeleteScaleTable As Windows.Forms.Button
     Public WithEvents BTN_RenameScaleTable As Windows.Forms.Button
     Public WithEvents BTN_ScaleMultiplier As Windows.Forms.Button
@@ -61,5 +61,5 @@ Partial Class GSCMgr_Form
     Public WithEvents LBL_OptionalColor As Windows.Forms.Label
     Public WithEvents LBL_Tables As Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As Windows.Forms.Panel
-    Public WithEvents TAB_TransientTables As AFTTabPage
+    Public WithEvents TAB_TransientTables As RENVEVIATabPage
 End Class

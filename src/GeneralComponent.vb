@@ -1644,11 +1644,11 @@ Friend Class GeneralComponent
         Return MDParamIndex(iMDParam) > 0
     End Function
 
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
 
         With LocalList
-            For index As Integer = 0 To (.AFTList.Count - 1)
-                .SetItemChecked(index, JctTypeMDParamIsSelected(LocalList.AFTList(index).Value))
+            For index As Integer = 0 To (.RENVEVIAList.Count - 1)
+                .SetItemChecked(index, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(index).Value))
             Next
         End With
 

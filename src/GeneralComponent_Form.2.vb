@@ -281,7 +281,7 @@ Partial Friend Class GeneralComponent_Form
 
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
-            If .AFTList.Count > 0 Then
+            If .RENVEVIAList.Count > 0 Then
                 ' Any selection is cleared at once while the list has items, so the list is
                 ' display only.
                 .SelectedIndex = -1
@@ -607,10 +607,10 @@ Partial Friend Class GeneralComponent_Form
         End If
         ' Only the first entry with this text copies parent data alone. No tag is passed for it.
         If cText = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             CopyOtherJct(OtherJctIndex, 0, True) 'copy the other object into the spec window, copy only the parent data.
         Else
-            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             OtherJctTag = JctObj(OtherJctIndex).number
             ' Copying a junction onto itself is skipped before the copy dialog opens.
             If OtherJctIndex = CurrentJctIndex Then

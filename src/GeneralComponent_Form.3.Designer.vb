@@ -3,12 +3,12 @@ Partial Class GeneralComponent_Form
 
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As CodeBase.AFTTabPage
-    Public WithEvents LST_Undefined As CodeBase.AFTListBox
+    Public WithEvents TAB_Notes As CodeBase.RENVEVIATabPage
+    Public WithEvents LST_Undefined As CodeBase.RENVEVIAListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As CodeBase.AFTTabPage
-    Public WithEvents TAB_Specs As CodeBase.AFTTab
+    Public WithEvents TAB_Status As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_Specs As CodeBase.RENVEVIATab
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label

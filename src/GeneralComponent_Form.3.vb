@@ -15,74 +15,10 @@ Partial Friend Class GeneralComponent_Form
     Implements iSpecWinOptimization
 
     'generally accessible form variables - to be used where FormJctObj might not be desired
-    Friend FormJctObj As JunctionCommon
 
 #End Region
 
 #Region "Junction Form General Declarations and Functions"
-
-	Private CloseFormFlag As Boolean
-	Private HighlightOn As Integer
-	Private LoadFlag As Boolean
-    Private OriginalCustomData As String
-
-    Friend Cancelled As Boolean
-    Friend JumpToJctIndex As Integer
-    Friend JumpToPipeIndex As Integer
-    Friend CurrentJctIndex As Integer
-
-    Friend TempRawDataObj As RawDataSet
-    Friend TempRawDataOverwrite As Integer
-    Friend RawDataFileName As String
-
-    Private NumSaveDAIDs As Integer
-    Private SaveDAIDs() As Integer
-
-	Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-	Public WithEvents CMB_ElevationUnits As SelteVel
-	Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
-	Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
-	Public WithEvents LBL_ConnectedPipe_Downstream As System.Windows.Forms.Label
-	Public WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
-	Public WithEvents CMB_SameAs As AFTComboBox
-	Public WithEvents BTN_Jump As System.Windows.Forms.Button
-	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
-	Public WithEvents BTN_Help As System.Windows.Forms.Button
-	Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-	Public WithEvents CMB_CustomList As AFTComboBox
-	Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-	Public WithEvents CMB_RestrictedAreaUnits As SelteVel
-	Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
-	Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_BaseAreaType As AFTComboBox
-	Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-	Public WithEvents CMB_UserBaseAreaUnits As SelteVel
-	Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
-	Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-	Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
-	Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
-	Public WithEvents TAB_Curve_Graph As AFTTabPage
-	Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-	Public WithEvents TAB_Curve As AFTTab
-	Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-	Public WithEvents CMB_InitialPressureUnits As SelteVel
-	Public WithEvents CMB_InitialTemperatureUnits As SelteVel
-	Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-	Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
-	Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-	Public WithEvents CMB_IconSize As AFTComboBox
-	Public WithEvents LBL_IconSize As System.Windows.Forms.Label
-	Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
-	Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
-	Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
-	Public WithEvents LST_Constraints As AFTCheckedListBox
-	Public WithEvents LST_CostsInfo As AFTListBox
-	Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
-	Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
-	Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
-	Public WithEvents LST_Undefined As AFTListBox
-	Public WithEvents TAB_Specs As AFTTab
-	Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
     ''' <summary>
     ''' Returns -1 when every check passes, and 0 when any check sets NumFailMsgs or the raw data
@@ -233,7 +169,7 @@ Partial Friend Class GeneralComponent_Form
                 ' base area box only for types 2 and 3.
                 If OPT_Loss_KConstant.Checked Then TXT_Loss.BackColor = StdInputBackColor
 
-                Select Case CMB_BaseAreaType.AFTListSelectedValue
+                Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
                     Case 2, 3
                         TXT_UserBaseArea.BackColor = StdInputBackColor
                 End Select
@@ -436,7 +372,7 @@ Partial Friend Class GeneralComponent_Form
 
             'LOAD BASE AREA/DIAMETER DATA
             '----------------------------
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
 
             If .BaseAreaType >= 2 Then
                 If UnitsExist(.BaseAreaUnits) Then
@@ -462,9 +398,9 @@ Partial Friend Class GeneralComponent_Form
                 End If
             Next Index1
             ' All three selection buttons are disabled when the type has no constraints.
-            BTN_SelectConstraint_All.Enabled = LST_Constraints.AFTList.Count > 0
-            BTN_SelectConstraint_None.Enabled = LST_Constraints.AFTList.Count > 0
-            BTN_SelectConstraint_Invert.Enabled = LST_Constraints.AFTList.Count > 0
+            BTN_SelectConstraint_All.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+            BTN_SelectConstraint_None.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+            BTN_SelectConstraint_Invert.Enabled = LST_Constraints.RENVEVIAList.Count > 0
             'LOAD INCLUDE IN COSTS FLAG
             '--------------------------
             ClearOptions(FRM_Sizing)
@@ -608,7 +544,7 @@ Partial Friend Class GeneralComponent_Form
         ' The parent entry is added at the top of Same As, and SelectedIndex is set to -1 so
         ' nothing is preselected.
         If ParentJctIndex > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ParentJctIndex)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ParentJctIndex)
             CMB_SameAs.SelectedIndex = -1
         End If
 

@@ -208,7 +208,7 @@ Partial Friend Class GeneralComponent_Form
         'Transfer Base Area Data
         T.BaseAreaUnits = "None"  'set default to handle the case where the type is None
         ' A negative value means nothing is selected and is clamped to 0.
-        T.BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
+        T.BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue
         If T.BaseAreaType < 0 Then
             T.BaseAreaType = 0
         End If
@@ -299,7 +299,7 @@ Partial Friend Class GeneralComponent_Form
                 CMB_UserBaseAreaUnits.BindStart()
                 TXT_UserBaseArea.Text = ""
             Else
-                Select Case CMB_BaseAreaType.AFTListSelectedValue
+                Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
                     'Consider Rectangle and Circle all the same as NONE regarding the user base area and base area units.
                     Case 0, 1, 4, 5
                         CMB_UserBaseAreaUnits.BindStart()

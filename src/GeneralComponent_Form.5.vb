@@ -355,7 +355,7 @@ Partial Friend Class GeneralComponent_Form
         ' A negative index means no item, so nothing is stored or rechecked.
         If e.Index < 0 Then Exit Sub
 
-        ID = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        ID = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         ' ItemCheck is raised before the state changes, so NewValue is the state to store. Checked
         ' and Indeterminate both become True.
         value = CBool(e.NewValue)

@@ -38,14 +38,14 @@ Partial Class GeneralComponent_Form
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_RestrictedAreaUnits As SelteVel
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
@@ -53,7 +53,7 @@ Partial Class GeneralComponent_Form
     Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_BaseAreaType As AFTComboBox
+    Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_UserBaseAreaUnits As SelteVel
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
@@ -65,7 +65,7 @@ Partial Class GeneralComponent_Form
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
-    Public WithEvents TAB_LossMultipliers As AFTTabPage
+    Public WithEvents TAB_LossMultipliers As RENVEVIATabPage
     Public WithEvents LBL_MaxAxis As Label
     Public WithEvents TXT_MaxAxisValue As TextBox
 End Class

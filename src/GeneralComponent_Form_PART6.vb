@@ -122,13 +122,13 @@ Partial Class GeneralComponent_Form
     End Property
 
 
-    ReadOnly Property cCMB_CustomList As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    ReadOnly Property cCMB_CustomList As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    ReadOnly Property cCMB_Name As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
+    ReadOnly Property cCMB_Name As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -198,7 +198,7 @@ Partial Class GeneralComponent_Form
     End Property
 
 
-    ReadOnly Property cCMB_IconSize As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    ReadOnly Property cCMB_IconSize As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -243,7 +243,7 @@ Partial Class GeneralComponent_Form
     End Property
 
 
-    ReadOnly Property cTab_Specs As AFTTabPage Implements iCommonJunctionForm.cTab_Specs
+    ReadOnly Property cTab_Specs As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -355,7 +355,7 @@ Partial Class GeneralComponent_Form
     End Property
 
 
-    ReadOnly Property cCMB_BaseAreaType As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    ReadOnly Property cCMB_BaseAreaType As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
            Return CMB_BaseAreaType
         End Get
@@ -410,7 +410,7 @@ Partial Class GeneralComponent_Form
         End Get
     End Property
 
-    ReadOnly Property cGRA_Curve As AFTGraph Implements iSpecWinCurveData.cGRA_Curve
+    ReadOnly Property cGRA_Curve As RENVEVIAGraph Implements iSpecWinCurveData.cGRA_Curve
         Get
             Return GRA_Curve
         End Get
@@ -598,7 +598,7 @@ Partial Class GeneralComponent_Form
         End If
 
         ' One tab stop at 50 aligns the text that follows a tab in each line of the cost list.
-        i = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
+        i = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
 
         ' This block runs after the sizing block, so at this complexity level the design alerts
         ' and sizing tabs stay hidden whatever the sizing block chose.

@@ -37,7 +37,7 @@
 		Me.BTN_Select_All = New System.Windows.Forms.Button
 		Me.BTN_Select_Invert = New System.Windows.Forms.Button
 		Me.BTN_Select_None = New System.Windows.Forms.Button
-		Me.LST_GenCheckList = New AFTCheckedListBox
+		Me.LST_GenCheckList = New RENVEVIACheckedListBox
 		Me.LBL_Count = New System.Windows.Forms.Label
 		Me.PNL_Buttons.SuspendLayout()
 		Me.SuspendLayout()
@@ -223,7 +223,7 @@
 	Public WithEvents BTN_Select_All As System.Windows.Forms.Button
 	Public WithEvents BTN_Select_Invert As System.Windows.Forms.Button
 	Public WithEvents BTN_Select_None As System.Windows.Forms.Button
-  Public WithEvents LST_GenCheckList As AFTCheckedListBox
+  Public WithEvents LST_GenCheckList As RENVEVIACheckedListBox
   Public WithEvents LBL_Count As System.Windows.Forms.Label
 #End Region
 End Class

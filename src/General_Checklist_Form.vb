@@ -171,8 +171,8 @@ Friend Class General_Checklist_Form
         ' LoadFlag is True while FinializeLists fills the list, so change events from loading are
         ' ignored.
         If LoadFlag Then Exit Sub
-        Dim lkey As Integer = LST_GenCheckList.AFTListSelectedValue()
-        Dim lIsChecked = LST_GenCheckList.AFTListItemDataIsChecked(lkey)
+        Dim lkey As Integer = LST_GenCheckList.RENVEVIAListSelectedValue()
+        Dim lIsChecked = LST_GenCheckList.RENVEVIAListItemDataIsChecked(lkey)
         FormChkListChecked(lkey) = lIsChecked
 
         LBL_Count.Text = BuildSelectedItemCountDescription(LST_GenCheckList, FormChkListItems.Count, "Selected:")
@@ -190,8 +190,8 @@ Friend Class General_Checklist_Form
             ' The list is hidden while every item is changed, then shown again after the loop.
             .Visible = False
 
-            For i = 0 To .AFTList.Count - 1
-                FormChkListChecked(.AFTList(i).Value) = iTagVal
+            For i = 0 To .RENVEVIAList.Count - 1
+                FormChkListChecked(.RENVEVIAList(i).Value) = iTagVal
                 .SetItemChecked(i, iTagVal)
             Next i
 
@@ -209,8 +209,8 @@ Friend Class General_Checklist_Form
 
             .Visible = False
 
-            For i = 0 To .AFTList.Count - 1
-                FormChkListChecked(.AFTList(i).Value) = iTagVal
+            For i = 0 To .RENVEVIAList.Count - 1
+                FormChkListChecked(.RENVEVIAList(i).Value) = iTagVal
                 .SetItemChecked(i, iTagVal)
             Next i
 
@@ -227,11 +227,11 @@ Friend Class General_Checklist_Form
 
             .Visible = False
 
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 ' This must run before the next line, because it reads the check state before it
                 ' is flipped. CInt of a Boolean is -1 or 0, and Xor -1 flips it: checked gives -1
                 ' Xor -1 = 0 (False), and unchecked gives 0 Xor -1 = -1 (True).
-                FormChkListChecked(.AFTList(i).Value) = CInt(.GetItemChecked(i)) Xor CInt(NewValue)
+                FormChkListChecked(.RENVEVIAList(i).Value) = CInt(.GetItemChecked(i)) Xor CInt(NewValue)
                 .SetItemChecked(i, CInt(.GetItemChecked(i)) Xor CInt(NewValue))
             Next i
 
@@ -278,7 +278,7 @@ Friend Class General_Checklist_Form
         End If
 
         If LoadFlag Then Exit Sub
-        Dim lAftListCount As Integer = LST_GenCheckList.AFTList.Count
+        Dim lAftListCount As Integer = LST_GenCheckList.RENVEVIAList.Count
 
         'Get the current checked 
         Dim CurrentCheckedItems As List(Of AFTListItem) = SaveCheckedItemsInList(LST_GenCheckList)
@@ -293,17 +293,17 @@ Friend Class General_Checklist_Form
     ''' Items are added in ascending key order, because SortedList keeps its keys sorted. Each
     ''' item's value is its integer key. Checks are applied after BindEnd.
     ''' </summary>
-    Friend Sub LoadItemsIntoList(ByRef LocalList As AFTCheckedListBox)
+    Friend Sub LoadItemsIntoList(ByRef LocalList As RENVEVIACheckedListBox)
         LocalList.BindStart()
 
         Dim i As Integer
         For i = 0 To FormChkListItems.Count - 1
-            LocalList.AFTListAdd(FormChkListItems.Values(i), FormChkListItems.Keys(i))
+            LocalList.RENVEVIAListAdd(FormChkListItems.Values(i), FormChkListItems.Keys(i))
         Next
         LocalList.BindEnd()
         For i = 0 To FormChkListChecked.Count - 1
             If FormChkListChecked.Values(i) Then
-                LocalList.AFTListSetCheckedItem(FormChkListChecked.Keys(i))
+                LocalList.RENVEVIAListSetCheckedItem(FormChkListChecked.Keys(i))
             End If
         Next
         LBL_Count.Text = BuildSelectedItemCountDescription(LST_GenCheckList, FormChkListItems.Count, "Selected:")

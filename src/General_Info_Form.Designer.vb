@@ -28,7 +28,7 @@ Partial Class General_Info_Form
     Public WithEvents IMG_Msgbox As System.Windows.Forms.PictureBox
     Public WithEvents FRM_QuestionControls As System.Windows.Forms.Panel
     Public WithEvents BTN_Help As System.Windows.Forms.Button
-    Public WithEvents LST_Info As AFTListBox
+    Public WithEvents LST_Info As RENVEVIAListBox
     Public WithEvents BTN_Close As System.Windows.Forms.Button
     Public WithEvents BTN_Copy As System.Windows.Forms.Button
     Public WithEvents BTN_File As System.Windows.Forms.Button
@@ -48,7 +48,7 @@ Partial Class General_Info_Form
         Me.LSV_Info = New System.Windows.Forms.ListView
         Me.LBL_Header = New System.Windows.Forms.Label
         Me.BTN_No = New System.Windows.Forms.Button
-        Me.LST_Info = New CodeBase.AFTListBox
+        Me.LST_Info = New CodeBase.RENVEVIAListBox
         Me.PNL_SecondayButtons = New AFTPanel
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.BTN_File = New System.Windows.Forms.Button

@@ -55,8 +55,8 @@ Friend Class General_Info_Form
         SolveMod.BatchErrorArrayString = PrintString & (Me.LBL_Header.Text)
         AddStringToBatchErrorArray(SolveMod.BatchErrorArrayString)
 
-        For intLine = 0 To Me.LST_Info.AFTList.Count - 1
-            SolveMod.BatchErrorArrayString = PrintString & (Me.LST_Info.AFTList(intLine).Name)
+        For intLine = 0 To Me.LST_Info.RENVEVIAList.Count - 1
+            SolveMod.BatchErrorArrayString = PrintString & (Me.LST_Info.RENVEVIAList(intLine).Name)
             AddStringToBatchErrorArray(SolveMod.BatchErrorArrayString)
         Next intLine
     End Sub
@@ -186,14 +186,14 @@ Friend Class General_Info_Form
 
         With LST_Info
             ' An empty list leaves the clipboard unchanged.
-            If .AFTList.Count = 0 Then Exit Sub
+            If .RENVEVIAList.Count = 0 Then Exit Sub
 
             ' Lines are joined with CRLF and have no trailing newline. Unlike the file output, the
             ' header is not included.
-            IDorigination = .AFTList(0).Name
+            IDorigination = .RENVEVIAList(0).Name
 
-            For intLine = 1 To .AFTList.Count - 1
-                IDorigination = IDorigination & vbCrLf & LST_Info.AFTList(intLine).Name
+            For intLine = 1 To .RENVEVIAList.Count - 1
+                IDorigination = IDorigination & vbCrLf & LST_Info.RENVEVIAList(intLine).Name
             Next intLine
         End With
 
@@ -231,9 +231,9 @@ Friend Class General_Info_Form
             PrintLine(intFileNum, LBL_Header.Text)
             PrintLine(intFileNum, "")
 
-            For intLine = 0 To .AFTList.Count - 1
+            For intLine = 0 To .RENVEVIAList.Count - 1
                 'Print each element in list block
-                PrintLine(intFileNum, LST_Info.AFTList(intLine).Name)
+                PrintLine(intFileNum, LST_Info.RENVEVIAList(intLine).Name)
             Next intLine
         End With
         FileClose(intFileNum)
@@ -500,7 +500,7 @@ Friend Class General_Info_Form
             End If
 
             For intLine = 1 To NumLines
-                .AFTListAdd(DataString(intLine), -1)
+                .RENVEVIAListAdd(DataString(intLine), -1)
             Next
 
             .BindEnd()
@@ -561,7 +561,7 @@ Friend Class General_Info_Form
             End If
 
             For intLine = 0 To NumLines
-                .AFTListAdd(DataString(intLine), -1)
+                .RENVEVIAListAdd(DataString(intLine), -1)
             Next
 
             .BindEnd()
@@ -601,7 +601,7 @@ Friend Class General_Info_Form
             ' NumLines is the last index read in both cases. For a zero-based array of n strings
             ' pass n - 1.
             For intLine = If(ZeroIndexArray, 0, 1) To NumLines
-                .AFTListAdd(DataString(intLine), -1)
+                .RENVEVIAListAdd(DataString(intLine), -1)
             Next
 
             .BindEnd()
@@ -626,7 +626,7 @@ Friend Class General_Info_Form
             End If
 
             For intLine = 1 To NumLines
-                .AFTListAdd(DataString(intLine), -1)
+                .RENVEVIAListAdd(DataString(intLine), -1)
             Next
 
             .BindEnd()

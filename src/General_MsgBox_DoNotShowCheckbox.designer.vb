@@ -29,7 +29,7 @@ Partial Class General_MsgBox_DoNotShowCheckbox
         Me.LBL_Question = New System.Windows.Forms.Label()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.CHK_DoNotShowAgain = New System.Windows.Forms.CheckBox()
-        Me.PNL_YesNoOkCancel = New CodeBase.RENVEVIAPanel()
+        Me.PNL_YesNoOkCancel = New CodeBase.AFTPanel()
         Me.BTN_Yes = New System.Windows.Forms.Button()
         Me.BTN_No = New System.Windows.Forms.Button()
         Me.FRM_QuestionControls.SuspendLayout()
@@ -113,7 +113,7 @@ Partial Class General_MsgBox_DoNotShowCheckbox
         Me.BTN_Yes.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Yes.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Yes.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Yes.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_Yes.Image = My.Resources.Resources.aft16_check
         Me.BTN_Yes.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Yes.Location = New System.Drawing.Point(268, 14)
         Me.BTN_Yes.Name = "BTN_Yes"
@@ -128,7 +128,7 @@ Partial Class General_MsgBox_DoNotShowCheckbox
         Me.BTN_No.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_No.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_No.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_No.Image = My.Resources.Resources.renvevia16_cancel
+        Me.BTN_No.Image = My.Resources.Resources.aft16_cancel
         Me.BTN_No.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_No.Location = New System.Drawing.Point(371, 14)
         Me.BTN_No.Name = "BTN_No"
@@ -161,7 +161,7 @@ Partial Class General_MsgBox_DoNotShowCheckbox
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents PNL_YesNoOkCancel As CodeBase.RENVEVIAPanel
+    Friend WithEvents PNL_YesNoOkCancel As CodeBase.AFTPanel
     Public WithEvents BTN_Yes As System.Windows.Forms.Button
     Public WithEvents BTN_No As System.Windows.Forms.Button
 

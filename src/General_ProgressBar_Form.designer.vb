@@ -66,7 +66,7 @@ Partial Class General_ProgressBar_Form
         'BTN_Cancel
         '
         Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(198, 98)
         Me.BTN_Cancel.Name = "BTN_Cancel"

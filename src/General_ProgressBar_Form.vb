@@ -11,7 +11,7 @@ Friend Class General_ProgressBar_Form
 
         If SilentBatchRun Then
             'If we don't set these properties to a visible state we won't see it onscreen during a batch run
-            Me.Text = RENVEVIAAppName & " Background Batch Run"
+            Me.Text = AFTAppName & " Background Batch Run"
             Me.ControlBox = False
             Me.TopMost = False
             Me.ShowInTaskbar = True

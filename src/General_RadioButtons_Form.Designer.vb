@@ -40,7 +40,7 @@ End Sub
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.PNL_Buttons = New System.Windows.Forms.Panel()
-        Me.PNL_Options = New CodeBase.RENVEVIAPanel()
+        Me.PNL_Options = New CodeBase.AFTPanel()
         Me.OPT_GeneralOptions_Option5 = New System.Windows.Forms.RadioButton()
         Me.OPT_GeneralOptions_Option4 = New System.Windows.Forms.RadioButton()
         Me.OPT_GeneralOptions_Option3 = New System.Windows.Forms.RadioButton()
@@ -98,7 +98,7 @@ End Sub
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(240, 10)
         Me.BTN_Help.Name = "BTN_Help"
@@ -115,7 +115,7 @@ End Sub
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(144, 10)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -131,7 +131,7 @@ End Sub
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(48, 10)
         Me.BTN_OK.Name = "BTN_OK"
@@ -292,7 +292,7 @@ End Sub
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents PNL_Options As RENVEVIAPanel
+    Friend WithEvents PNL_Options As AFTPanel
     Friend WithEvents PNL_Remember As System.Windows.Forms.Panel
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents CHK_RememberSelection As System.Windows.Forms.CheckBox

@@ -41,11 +41,11 @@ Partial Class General_Table_Form
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem()
         Me.BTN_EditTransGrid = New AFTButtonSplit()
-        Me.TAB_Specs = New AFTTab()
-        Me.TAB_Chart = New AFTTabPage()
+        Me.TAB_Specs = New RENVEVIATab()
+        Me.TAB_Chart = New RENVEVIATabPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
-        Me.GRA_Curve = New AFTGraph()
-        Me.TAB_Table = New AFTTabPage()
+        Me.GRA_Curve = New RENVEVIAGraph()
+        Me.TAB_Table = New RENVEVIATabPage()
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
         Me.PNL_Grid = New System.Windows.Forms.Panel()
         Me.LBL_UnchartedWarning = New System.Windows.Forms.Label()
@@ -476,12 +476,12 @@ Partial Class General_Table_Form
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BTN_EditTransGrid As AFTButtonSplit
-    Public WithEvents TAB_Specs As AFTTab
-    Public WithEvents TAB_Chart As AFTTabPage
+    Public WithEvents TAB_Specs As RENVEVIATab
+    Public WithEvents TAB_Chart As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Table As AFTTabPage
+    Public WithEvents TAB_Table As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Friend WithEvents GRA_Curve As AFTGraph
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
     Friend WithEvents PNL_Grid As System.Windows.Forms.Panel
     Friend WithEvents LBL_UnchartedWarning As System.Windows.Forms.Label
     Friend WithEvents PNL_Legend As System.Windows.Forms.Panel

@@ -19,7 +19,7 @@ Friend Class General_Textbox_Form
         LBL_Location.Visible = True
         TXT_Location.Visible = True
         chkOption.Visible = False
-        Text = RENVEVIAAppName & " User Log Contact Information"
+        Text = AFTAppName & " User Log Contact Information"
         LBL_Header.Text = "Contact &Name"
 
 

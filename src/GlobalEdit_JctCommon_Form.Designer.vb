@@ -35,7 +35,7 @@
 	Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
 	Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-	Public WithEvents CMB_IconSize As AFTComboBox
+	Public WithEvents CMB_IconSize As RENVEVIAComboBox
 	Public WithEvents LBL_IconSize As System.Windows.Forms.Label
 	Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
@@ -78,11 +78,11 @@
 		Me.PNL_Elevation = New System.Windows.Forms.Panel
 		Me.PNL_DesignAlerts = New System.Windows.Forms.Panel
 		Me.PNL_Notes = New System.Windows.Forms.Panel
-		Me.LST_DesignAlerts = New AFTCheckedListBox()
+		Me.LST_DesignAlerts = New RENVEVIACheckedListBox()
 		Me.CMB_ElevationUnits = New SelteVel()
 		Me.CMB_InitialPressureUnits = New SelteVel()
 		Me.CMB_InitialTemperatureUnits = New SelteVel()
-		Me.CMB_IconSize = New AFTComboBox()
+		Me.CMB_IconSize = New RENVEVIAComboBox()
 		Me.FRM_InitialPressure.SuspendLayout()
 		Me.FRM_Display.SuspendLayout()
 		Me.FRM_Icon.SuspendLayout()
@@ -505,7 +505,7 @@
 	Public WithEvents BTN_DAInvert As System.Windows.Forms.Button
 	Public WithEvents BTN_DAAll As System.Windows.Forms.Button
 	Public WithEvents BTN_DANone As System.Windows.Forms.Button
-	Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+	Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
 	Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
 	Public WithEvents Label1 As System.Windows.Forms.Label
 	Friend WithEvents PNL_Elevation As System.Windows.Forms.Panel

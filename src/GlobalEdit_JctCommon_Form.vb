@@ -100,12 +100,12 @@ Friend Class GlobalEdit_JctCommon_Form
 		With CMB_IconSize
 			.BindStart()
 			
-			.AFTListAdd("200%", 200)
-			.AFTListAdd("150%", 150)
-			.AFTListAdd("100%", 100)
-			.AFTListAdd("75%", 75)
-			.AFTListAdd("50%", 50)
-			.AFTListAdd("25%", 25)
+			.RENVEVIAListAdd("200%", 200)
+			.RENVEVIAListAdd("150%", 150)
+			.RENVEVIAListAdd("100%", 100)
+			.RENVEVIAListAdd("75%", 75)
+			.RENVEVIAListAdd("50%", 50)
+			.RENVEVIAListAdd("25%", 25)
 			
 			.BindEnd()
 		End With

@@ -344,7 +344,7 @@ Partial Class GlobalEdit_Junction_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(533, 535)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -360,7 +360,7 @@ Partial Class GlobalEdit_Junction_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(637, 535)
         Me.BTN_Help.Name = "BTN_Help"
@@ -377,7 +377,7 @@ Partial Class GlobalEdit_Junction_Form
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.Enabled = False
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(438, 535)
         Me.BTN_OK.Name = "BTN_OK"
@@ -406,7 +406,7 @@ Partial Class GlobalEdit_Junction_Form
         Me.BTN_ApplyChanges.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_ApplyChanges.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ApplyChanges.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ApplyChanges.Image = My.Resources.renvevia16_Arrow_Blue_Right_2
+        Me.BTN_ApplyChanges.Image = My.Resources.aft16_Arrow_Blue_Right_2
         Me.BTN_ApplyChanges.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ApplyChanges.Location = New System.Drawing.Point(287, 535)
         Me.BTN_ApplyChanges.Name = "BTN_ApplyChanges"
@@ -464,7 +464,7 @@ Partial Class GlobalEdit_Junction_Form
         '
         'PIC_1
         '
-        Me.PIC_1.Image = My.Resources.renvevia16_Number_1
+        Me.PIC_1.Image = My.Resources.aft16_Number_1
         Me.PIC_1.Location = New System.Drawing.Point(14, 6)
         Me.PIC_1.Name = "PIC_1"
         Me.PIC_1.Size = New System.Drawing.Size(16, 16)
@@ -714,7 +714,7 @@ Partial Class GlobalEdit_Junction_Form
         '
         'PIC_2
         '
-        Me.PIC_2.Image = My.Resources.renvevia16_Number_2
+        Me.PIC_2.Image = My.Resources.aft16_Number_2
         Me.PIC_2.Location = New System.Drawing.Point(151, 6)
         Me.PIC_2.Name = "PIC_2"
         Me.PIC_2.Size = New System.Drawing.Size(16, 16)
@@ -723,7 +723,7 @@ Partial Class GlobalEdit_Junction_Form
         '
         'PIC_3a
         '
-        Me.PIC_3a.Image = My.Resources.renvevia16_Number_3a
+        Me.PIC_3a.Image = My.Resources.aft16_Number_3a
         Me.PIC_3a.Location = New System.Drawing.Point(14, 121)
         Me.PIC_3a.Name = "PIC_3a"
         Me.PIC_3a.Size = New System.Drawing.Size(16, 16)
@@ -732,7 +732,7 @@ Partial Class GlobalEdit_Junction_Form
         '
         'PIC_3b
         '
-        Me.PIC_3b.Image = My.Resources.renvevia16_Number_3b
+        Me.PIC_3b.Image = My.Resources.aft16_Number_3b
         Me.PIC_3b.Location = New System.Drawing.Point(269, 121)
         Me.PIC_3b.Name = "PIC_3b"
         Me.PIC_3b.Size = New System.Drawing.Size(16, 16)
@@ -742,7 +742,7 @@ Partial Class GlobalEdit_Junction_Form
         'PIC_4
         '
         Me.PIC_4.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
-        Me.PIC_4.Image = My.Resources.renvevia16_Number_4
+        Me.PIC_4.Image = My.Resources.aft16_Number_4
         Me.PIC_4.Location = New System.Drawing.Point(265, 536)
         Me.PIC_4.Name = "PIC_4"
         Me.PIC_4.Size = New System.Drawing.Size(16, 16)
@@ -752,7 +752,7 @@ Partial Class GlobalEdit_Junction_Form
         'PIC_5
         '
         Me.PIC_5.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
-        Me.PIC_5.Image = My.Resources.renvevia16_Number_5
+        Me.PIC_5.Image = My.Resources.aft16_Number_5
         Me.PIC_5.Location = New System.Drawing.Point(416, 536)
         Me.PIC_5.Name = "PIC_5"
         Me.PIC_5.Size = New System.Drawing.Size(16, 16)

@@ -1445,19 +1445,19 @@ Friend Class GlobalEdit_Junction_Form
     ''' Directions_SetupForNextStep. Each call appends, so the first six entries are the ones used.
     ''' </summary>
     Private Sub MakeNumberImageLists()
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_1)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_2)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_3a)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_3b)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_4)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_5)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_1)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_2)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_3a)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_3b)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_4)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_5)
 
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_1_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_2_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_3a_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_3b_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_4_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_5_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_1_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_2_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_3a_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_3b_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_4_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_5_Disabled)
     End Sub
     ''' <summary>
     ''' Restarts the flash from the off state; the timer interval is 500 ms.

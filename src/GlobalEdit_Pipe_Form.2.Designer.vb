@@ -217,7 +217,7 @@ Partial Class GlobalEdit_Pipe_Form
         Me.BTN_ApplyChanges.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ApplyChanges.Enabled = False
         Me.BTN_ApplyChanges.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ApplyChanges.Image = My.Resources.Resources.renvevia16_Arrow_Blue_Right_2
+        Me.BTN_ApplyChanges.Image = My.Resources.Resources.aft16_Arrow_Blue_Right_2
         Me.BTN_ApplyChanges.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ApplyChanges.Location = New System.Drawing.Point(265, 526)
         Me.BTN_ApplyChanges.Name = "BTN_ApplyChanges"
@@ -234,7 +234,7 @@ Partial Class GlobalEdit_Pipe_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(527, 526)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -250,7 +250,7 @@ Partial Class GlobalEdit_Pipe_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(631, 526)
         Me.BTN_Help.Name = "BTN_Help"
@@ -280,7 +280,7 @@ Partial Class GlobalEdit_Pipe_Form
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.Enabled = False
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(431, 526)
         Me.BTN_OK.Name = "BTN_OK"
@@ -469,7 +469,7 @@ Partial Class GlobalEdit_Pipe_Form
         'PIC_5
         '
         Me.PIC_5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.PIC_5.Image = My.Resources.Resources.renvevia16_Number_5
+        Me.PIC_5.Image = My.Resources.Resources.aft16_Number_5
         Me.PIC_5.Location = New System.Drawing.Point(409, 526)
         Me.PIC_5.Name = "PIC_5"
         Me.PIC_5.Size = New System.Drawing.Size(16, 16)
@@ -479,7 +479,7 @@ Partial Class GlobalEdit_Pipe_Form
         'PIC_4
         '
         Me.PIC_4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.PIC_4.Image = My.Resources.Resources.renvevia16_Number_4
+        Me.PIC_4.Image = My.Resources.Resources.aft16_Number_4
         Me.PIC_4.Location = New System.Drawing.Point(243, 526)
         Me.PIC_4.Name = "PIC_4"
         Me.PIC_4.Size = New System.Drawing.Size(16, 16)
@@ -488,7 +488,7 @@ Partial Class GlobalEdit_Pipe_Form
         '
         'PIC_3b
         '
-        Me.PIC_3b.Image = My.Resources.Resources.renvevia16_Number_3b
+        Me.PIC_3b.Image = My.Resources.Resources.aft16_Number_3b
         Me.PIC_3b.Location = New System.Drawing.Point(262, 108)
         Me.PIC_3b.Name = "PIC_3b"
         Me.PIC_3b.Size = New System.Drawing.Size(16, 16)
@@ -497,7 +497,7 @@ Partial Class GlobalEdit_Pipe_Form
         '
         'PIC_1
         '
-        Me.PIC_1.Image = My.Resources.Resources.renvevia16_Number_1
+        Me.PIC_1.Image = My.Resources.Resources.aft16_Number_1
         Me.PIC_1.Location = New System.Drawing.Point(20, 9)
         Me.PIC_1.Name = "PIC_1"
         Me.PIC_1.Size = New System.Drawing.Size(16, 16)
@@ -506,7 +506,7 @@ Partial Class GlobalEdit_Pipe_Form
         '
         'PIC_3a
         '
-        Me.PIC_3a.Image = My.Resources.Resources.renvevia16_Number_3a
+        Me.PIC_3a.Image = My.Resources.Resources.aft16_Number_3a
         Me.PIC_3a.Location = New System.Drawing.Point(20, 108)
         Me.PIC_3a.Name = "PIC_3a"
         Me.PIC_3a.Size = New System.Drawing.Size(16, 16)
@@ -515,7 +515,7 @@ Partial Class GlobalEdit_Pipe_Form
         '
         'PIC_2
         '
-        Me.PIC_2.Image = My.Resources.Resources.renvevia16_Number_2
+        Me.PIC_2.Image = My.Resources.Resources.aft16_Number_2
         Me.PIC_2.Location = New System.Drawing.Point(141, 9)
         Me.PIC_2.Name = "PIC_2"
         Me.PIC_2.Size = New System.Drawing.Size(16, 16)

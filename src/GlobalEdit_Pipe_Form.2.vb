@@ -4,7 +4,7 @@ Partial Friend Class GlobalEdit_Pipe_Form
     Inherits System.Windows.Forms.Form
 
 #Region "Windows Form Designer generated code "
-    Public WithEvents CMB_ExistingPipes As AFTComboBox
+    Public WithEvents CMB_ExistingPipes As RENVEVIAComboBox
     Public WithEvents OPT_PipeTypes_Existing As System.Windows.Forms.RadioButton
     Public WithEvents OPT_PipeTypes_New As System.Windows.Forms.RadioButton
     Public WithEvents LBL_ExistingInfo As System.Windows.Forms.Label
@@ -155,9 +155,9 @@ Partial Friend Class GlobalEdit_Pipe_Form
         Dim LocErrorCount As Integer
         Dim FirstErrorSubScript As Integer = 1
         ' The checked state is read by list position. The item Value is the index into PipeObj.
-        For LoopP = 0 To LST_Pipes.AFTList.Count - 1
+        For LoopP = 0 To LST_Pipes.RENVEVIAList.Count - 1
             If LST_Pipes.GetItemChecked(LoopP) Then
-                NewP = LST_Pipes.AFTList(LoopP).Value
+                NewP = LST_Pipes.RENVEVIAList(LoopP).Value
 
                 ' PipeObj(0) is the source of the values copied from the grid, so it must be set
                 ' up before Apply.
@@ -266,7 +266,7 @@ Partial Friend Class GlobalEdit_Pipe_Form
             ' LoadFlag is cleared briefly so the combo's selection handler acts on this
             ' preselected pipe, then it is set back for the rest of the load.
             LoadFlag = False
-            CMB_ExistingPipes.AFTListSetSelectedItem(PipeObj(SelectedObjs.GetSelectedPipe(1)).NumberAndName(False, 1, False), True)
+            CMB_ExistingPipes.RENVEVIAListSetSelectedItem(PipeObj(SelectedObjs.GetSelectedPipe(1)).NumberAndName(False, 1, False), True)
             LoadFlag = True
             'Skip the directions since there are no steps involved if the user selects a single pipe first
             Directions_SetupForNextStep(3)

@@ -133,7 +133,7 @@ Partial Class GlobalEdit_Pipe_Form
         With CMB_ExistingPipes
             .BindStart()
             For Each kvp As KeyValuePair(Of Integer, Tuple(Of Integer, String)) In SortedKeys
-                .AFTListAdd(kvp.Value.Item2, kvp.Value.Item1)
+                .RENVEVIAListAdd(kvp.Value.Item2, kvp.Value.Item1)
             Next
             .BindEnd()
         End With
@@ -142,8 +142,8 @@ Partial Class GlobalEdit_Pipe_Form
     Private Sub CMB_ExistingPipes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_ExistingPipes.SelectedIndexChanged
         If LoadFlag = False Then
             UpdateAppliedPipes()
-            If CMB_ExistingPipes.AFTListSelectedValue > 0 Then
-                Dim FillSuccess As Boolean = PipeObj(CMB_ExistingPipes.AFTListSelectedValue).FillEditGrid(GRD_SpecificPipeChanges)
+            If CMB_ExistingPipes.RENVEVIAListSelectedValue > 0 Then
+                Dim FillSuccess As Boolean = PipeObj(CMB_ExistingPipes.RENVEVIAListSelectedValue).FillEditGrid(GRD_SpecificPipeChanges)
                 SetupEditGrid()
                 Directions_SetupForNextStep(3)
                 LBL_GridHidden_Existing.Visible = False
@@ -192,8 +192,8 @@ Partial Class GlobalEdit_Pipe_Form
             If OPT_PipeTypes_Existing.Checked = True Then
                 CMB_ExistingPipes.Enabled = True
                 UpdateAppliedPipes()
-                If CMB_ExistingPipes.AFTListSelectedValue > 0 Then
-                    Dim FillSuccess As Boolean = PipeObj(CMB_ExistingPipes.AFTListSelectedValue).FillEditGrid(GRD_SpecificPipeChanges)
+                If CMB_ExistingPipes.RENVEVIAListSelectedValue > 0 Then
+                    Dim FillSuccess As Boolean = PipeObj(CMB_ExistingPipes.RENVEVIAListSelectedValue).FillEditGrid(GRD_SpecificPipeChanges)
                     SetupEditGrid()
                     Directions_SetupForNextStep(3)
                 Else

@@ -899,7 +899,7 @@ Module Graph
         ''' junction indexes, and legends read "Pump J&lt;tag&gt; ...". An unsplit AOR curve is
         ''' drawn solid, thickness 2 and antialiased instead of dash-dot-dot.
         ''' </summary>
-        Friend Function FinalizeSeries(PumpCurveSetByTag As Dictionary(Of Integer, ElbeNixFunctions.ElbeNixInstruction_PumpvSystem.PumpSystemCurveSeriesSet)) As List(Of DevExpress.XtraCharts.Series)
+        Friend Function FinalizeSeries(PumpCurveSetByTag As Dictionary(Of Integer, AFTGraphFunctions.AFTGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet)) As List(Of DevExpress.XtraCharts.Series)
             Dim ListOfSeries As New List(Of DevExpress.XtraCharts.Series)
             Dim dx As Single = 0
             Dim maxX As Single = 0

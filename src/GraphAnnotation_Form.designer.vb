@@ -28,7 +28,7 @@ Partial Class GraphAnnotation_Form
         Me.BTN_AppDefaults = New System.Windows.Forms.Button()
         Me.BTN_SetAsDefault = New System.Windows.Forms.Button()
         Me.BTN_UserDefaults = New System.Windows.Forms.Button()
-        Me.RenveviaPanel1 = New CodeBase.RENVEVIAPanel()
+        Me.RenveviaPanel1 = New CodeBase.AFTPanel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.cmbConnectorStyle = New CodeBase.RENVEVIAComboBox()
@@ -49,21 +49,21 @@ Partial Class GraphAnnotation_Form
         Me.RenveviaPanel1.SuspendLayout()
         CType(Me.tbBorderThick, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
-        Me.cmdOK.Image = My.Resources.renvevia16_check
+        Me.cmdOK.Image = My.Resources.aft16_check
         Me.cmdOK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdOK.Location = New System.Drawing.Point(279, 228)
         Me.cmdOK.Name = "cmdOK"
         Me.cmdOK.Size = New System.Drawing.Size(100, 27)
         Me.cmdOK.TabIndex = 5
         Me.cmdOK.Text = "OK"
-        Me.cmdCancel.Image = My.Resources.renvevia16_db_cancel_2
+        Me.cmdCancel.Image = My.Resources.aft16_db_cancel_2
         Me.cmdCancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdCancel.Location = New System.Drawing.Point(385, 228)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(105, 27)
         Me.cmdCancel.TabIndex = 6
         Me.cmdCancel.Text = "  Cancel"
-        Me.cmdDelete.Image = My.Resources.renvevia16_Delete
+        Me.cmdDelete.Image = My.Resources.aft16_Delete
         Me.cmdDelete.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdDelete.Location = New System.Drawing.Point(385, 199)
         Me.cmdDelete.Name = "cmdDelete"
@@ -264,7 +264,7 @@ Partial Class GraphAnnotation_Form
     Friend WithEvents cmdAlignLeft As System.Windows.Forms.Button
     Friend WithEvents cmdAlignCenter As System.Windows.Forms.Button
     Friend WithEvents cmdAlignRight As System.Windows.Forms.Button
-    Friend WithEvents RenveviaPanel1 As CodeBase.RENVEVIAPanel
+    Friend WithEvents RenveviaPanel1 As CodeBase.AFTPanel
     Friend WithEvents cmdTextColor As System.Windows.Forms.Button
     Public WithEvents BTN_AppDefaults As System.Windows.Forms.Button
     Public WithEvents BTN_SetAsDefault As System.Windows.Forms.Button

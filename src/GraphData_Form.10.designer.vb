@@ -149,13 +149,13 @@ Partial Class GraphData_Form
         '
         'tl_Forces
         '
-        Me.tl_Forces.AFTCellHeight = 20
-        Me.tl_Forces.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_Forces.AFTColorRight = System.Drawing.Color.White
-        Me.tl_Forces.AFTControlborder = 1
-        Me.tl_Forces.AFTControlPadding = 4
-        Me.tl_Forces.AFTHeightAdjust = 1
-        Me.tl_Forces.AFTPerformLayout = True
+        Me.tl_Forces.RENVEVIACellHeight = 20
+        Me.tl_Forces.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_Forces.RENVEVIAColorRight = System.Drawing.Color.White
+        Me.tl_Forces.RENVEVIAControlborder = 1
+        Me.tl_Forces.RENVEVIAControlPadding = 4
+        Me.tl_Forces.RENVEVIAHeightAdjust = 1
+        Me.tl_Forces.RENVEVIAPerformLayout = True
         Me.tl_Forces.BackColor = System.Drawing.Color.DarkGray
         Me.tl_Forces.ColumnCount = 2
         Me.tl_Forces.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 140.0!))
@@ -974,13 +974,13 @@ Partial Class GraphData_Form
         '
         'AftTableLayout4
         '
-        Me.AftTableLayout4.AFTCellHeight = 20
-        Me.AftTableLayout4.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.AftTableLayout4.AFTColorRight = System.Drawing.Color.White
-        Me.AftTableLayout4.AFTControlborder = 1
-        Me.AftTableLayout4.AFTControlPadding = 4
-        Me.AftTableLayout4.AFTHeightAdjust = 1
-        Me.AftTableLayout4.AFTPerformLayout = True
+        Me.AftTableLayout4.RENVEVIACellHeight = 20
+        Me.AftTableLayout4.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        Me.AftTableLayout4.RENVEVIAColorRight = System.Drawing.Color.White
+        Me.AftTableLayout4.RENVEVIAControlborder = 1
+        Me.AftTableLayout4.RENVEVIAControlPadding = 4
+        Me.AftTableLayout4.RENVEVIAHeightAdjust = 1
+        Me.AftTableLayout4.RENVEVIAPerformLayout = True
         Me.AftTableLayout4.BackColor = System.Drawing.Color.DarkGray
         Me.AftTableLayout4.ColumnCount = 2
         Me.AftTableLayout4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))

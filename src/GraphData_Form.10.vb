@@ -124,8 +124,6 @@ Partial Friend Class GraphData_Form
 		ComponentData.WkspGroups.ClearChangeFlag()
 	End Sub
 
-	Friend Property AutoRun As Boolean
-
 	Sub PageVisibleChanged(ByVal o As Object, ByVal e As System.EventArgs)
 		Dim tp As DevExpress.XtraTab.XtraTabPage = o
 	End Sub
@@ -264,7 +262,7 @@ Partial Friend Class GraphData_Form
 						' Before the pump list is reported as empty, pumps checked in the
 						' multi-pump tree are copied into it.
 						For Each Pump As GraphMultiPump In tvw_PVSMultiPump.GetPumps(GraphDataMultiPump_Form.GetPumpsEnum.Checked, False)
-							chklst_PvSMultiplePumps.AFTListSetCheckedItem(Pump.Tag)
+							chklst_PvSMultiplePumps.RENVEVIAListSetCheckedItem(Pump.Tag)
 						Next
 
 					End If
@@ -506,7 +504,7 @@ Partial Friend Class GraphData_Form
 		opt_DisplayPairs_ShowApplied.Image = My.Resources.aft16_showSelected
 		opt_DisplayPairs_ShowAll.Image = My.Resources.aft16_showAll
 		btn_Apply.Image = My.Resources.aft16_Check_Blue
-		lbl_ProfileParameter.AFTCollapseButton.Visible = False
+		lbl_ProfileParameter.RENVEVIACollapseButton.Visible = False
 		lbl_ProfileParameter.SuppressButtonClick = True
 		' Click handlers are wired only when the form is not shown modally.
 		If Not Modal Then

@@ -700,7 +700,7 @@ Partial Class GraphData_Form
     Me.tab_TransientPipe.ResumeLayout(False)
     Me.tab_TransientPipe.PerformLayout()
     Me.pnl_TransientPipe.ResumeLayout(False)
-    Me.AftTableLayout1.ResumeLayout(False)
+    Me.RenveviaTableLayout1.ResumeLayout(False)
     Me.pnl_TransientPipeY2.ResumeLayout(False)
     Me.pnl_TransientPipeY1.ResumeLayout(False)
     Me.tl_TransientPipe.ResumeLayout(False)

@@ -168,7 +168,7 @@ Partial Friend Class GraphData_Form
 
             ' TransientDataExists is only ever set True here, never reset, so a True value from an
             ' earlier call survives.
-            For Each TabPage As AFTTabPage In FORMOutput.TAB_PipeOutput.TabPages
+            For Each TabPage As RENVEVIATabPage In FORMOutput.TAB_PipeOutput.TabPages
                 If TabPage.Name = "Transient_MaxMin_Table" Then
                     TransientDataExists = True
                     Exit For
@@ -193,11 +193,11 @@ Partial Friend Class GraphData_Form
             Call InitializeGraphTypes()
 
             Units_Mod.Load_MassFlowRate_Units(cmb_SystemXUnits)
-            LBL_SystemFlowUnits.Text = cmb_SystemXUnits.AFTListSelectedNameText
+            LBL_SystemFlowUnits.Text = cmb_SystemXUnits.RENVEVIAListSelectedNameText
 
             Units_Mod.Load_PressureDifferential_Units(cmb_SystemYUnits)
             Units_Mod.Load_MassFlowRate_Units(cmb_PvSXUnits)
-            lbl_PvSFlowStartUnits.Text = cmb_PvSXUnits.AFTListSelectedNameText
+            lbl_PvSFlowStartUnits.Text = cmb_PvSXUnits.RENVEVIAListSelectedNameText
             Units_Mod.Load_PressureDifferential_Units(cmb_PvSYUnits)
 
             ' The pump-versus-system page gets graph type 0, with the first single pump
@@ -251,10 +251,10 @@ Partial Friend Class GraphData_Form
 
             Me.ResumeLayout()
 
-            lbl_TransientPipeParameterY1.AFTCollapse = True
-            lbl_TransientJunctionsParameterY1.AFTCollapse = True
-            lbl_ProfileParameter.AFTCollapse = True
-            lbl_XTSParameters.AFTCollapse = True
+            lbl_TransientPipeParameterY1.RENVEVIACollapse = True
+            lbl_TransientJunctionsParameterY1.RENVEVIACollapse = True
+            lbl_ProfileParameter.RENVEVIACollapse = True
+            lbl_XTSParameters.RENVEVIACollapse = True
             ' The dictionary is cleared first so re-adding the five usage keys on a repeated
             ' ReInit does not meet existing keys. Each list starts empty, matching the "Current
             ' Only" labels below.
@@ -329,7 +329,7 @@ Partial Friend Class GraphData_Form
             lbl_GradelineAnimationTimeUnits.Visible = False
             cmb_GradelineAnimationTimeUnits.Visible = False
         End If
-        tl_Profile.AFTHeightAdjust = 1
+        tl_Profile.RENVEVIAHeightAdjust = 1
 
         tab_Specs.TabPages(5).PageVisible = False
         ' Settings are read back from an existing graph only when output and a graph are both
@@ -343,17 +343,17 @@ Partial Friend Class GraphData_Form
     ''' Fills the combo with 10 to 90 in steps of 10, then 100 to 200 in steps of 25 (14 entries),
     ''' and selects "10".
     ''' </summary>
-    Private Sub LoadDataPointCombo(ByRef Combo1 As AFTComboBox)
+    Private Sub LoadDataPointCombo(ByRef Combo1 As RENVEVIAComboBox)
 
         Dim i As Integer
         With Combo1
             .BindStart()
-            .AFTList.Clear()
+            .RENVEVIAList.Clear()
             For i = 10 To 90 Step 10
-                .AFTListAdd(ToSTR(i), i)
+                .RENVEVIAListAdd(ToSTR(i), i)
             Next
             For i = 100 To 200 Step 25
-                .AFTListAdd(ToSTR(i), i)
+                .RENVEVIAListAdd(ToSTR(i), i)
 
             Next
             .SelectedIndex = Find_ComboBox_ListIndex(Combo1, "10", False, False)
@@ -511,7 +511,7 @@ Partial Friend Class GraphData_Form
         Dim UnitName As String
 
         Dim UnitSelected As String
-        Dim Parambox As AFTComboBox, unitbox As SelteVel
+        Dim Parambox As RENVEVIAComboBox, unitbox As SelteVel
         If eventSender Is cmb_ProfileParameters Then
             Parambox = cmb_ProfileParameters
             unitbox = cmb_ProfileYUnits
@@ -521,7 +521,7 @@ Partial Friend Class GraphData_Form
         End If
         ' An empty parameter list clears the units and exits without marking the set dirty.
         If Parambox.Items.Count = 0 Then
-            unitbox.AFTList.Clear()
+            unitbox.RENVEVIAList.Clear()
             Exit Sub
         End If
         Dim LoadingOption As Boolean = False
@@ -554,16 +554,16 @@ Partial Friend Class GraphData_Form
             Select Case CInt(.SelectedItem.Value)
                 Case -1 '''NONE
                     unitbox.SelectedIndex = -1
-                    unitbox.AFTList.Clear()
+                    unitbox.RENVEVIAList.Clear()
                 Case Else
                     OutputIndex = ComponentData.PipeOutputParams(Graphics.PipeProfileParameters(CInt(.SelectedItem.Value)).InletPipeOutputType).UnitType
                     ' A negative unit type means the parameter has no units, so the list is
                     ' cleared and "None" is used.
                     If OutputIndex >= 0 Then
-                        UnitName = AFT.ComponentData.ParameterData.PreferredUnits(OutputIndex)
+                        UnitName = ComponentData.ParameterData.PreferredUnits(OutputIndex)
                     Else
                         unitbox.SelectedIndex = -1
-                        unitbox.AFTList.Clear()
+                        unitbox.RENVEVIAList.Clear()
                         UnitName = "None"
                     End If
                     ' Waterhammer transient analysis passes the selected value straight through.

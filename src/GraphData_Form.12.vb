@@ -15,7 +15,7 @@ Partial Friend Class GraphData_Form
     ''' event.
     ''' </summary>
     Private Sub cmb_TransientJunctionsParameter_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmb_TransientJunctionsParameter.SelectedIndexChanged, cmb_TransientJunctionsParameterY2.SelectedIndexChanged
-        Dim Sender As AFTComboBox = eventSender
+        Dim Sender As RENVEVIAComboBox = eventSender
         Dim UnitCombo As SelteVel
         If Sender Is cmb_TransientJunctionsParameter Then
             UnitCombo = cmb_TransientJunctionsYUnits
@@ -72,7 +72,7 @@ Partial Friend Class GraphData_Form
     ''' </summary>
     Private Sub cmb_TransientPipeParameters_SelectedIndexChanged(ByVal o As Object, ByVal eventArgs As System.EventArgs) Handles cmb_TransientPipeParameters.SelectedIndexChanged, cmb_TransientPipeParametersY2.SelectedIndexChanged
 
-        Dim Sender As AFTComboBox
+        Dim Sender As RENVEVIAComboBox
 
         Dim IsChanged As Boolean
         Dim Selected As Integer, category As Integer
@@ -94,25 +94,25 @@ Partial Friend Class GraphData_Form
             UnitCombo = cmb_TransientPipeYUnitsY2
         End If
 28:     If Sender.Items.Count = 0 Then
-30:         cmb_TransientPipeYUnits.AFTList.Clear()
-32:         cmb_TransientPipeYUnitsY2.AFTList.Clear()
+30:         cmb_TransientPipeYUnits.RENVEVIAList.Clear()
+32:         cmb_TransientPipeYUnitsY2.RENVEVIAList.Clear()
         Else
 
             ' With no unit selected, an empty string is passed, so no previous unit is reselected.
             If UnitCombo.SelectedIndex = -1 Then
                 PipeTransOutputUnitsY1 = ""
             Else
-                PipeTransOutputUnitsY1 = UnitCombo.AFTListSelectedNameText
+                PipeTransOutputUnitsY1 = UnitCombo.RENVEVIAListSelectedNameText
             End If
         With Sender
 38:         If .SelectedIndex > -1 Then
 40:             Selected = Sender.SelectedItem.value
 42:             If Selected = -1 Then
-44:                 UnitCombo.AFTList.Clear()
+44:                 UnitCombo.RENVEVIAList.Clear()
                 Else
 48:                 category = ComponentData.PipeTransOutputParams(Selected).UnitType
 50:                 If category = -1 Then
-52:                     UnitCombo.AFTList.Clear()
+52:                     UnitCombo.RENVEVIAList.Clear()
                     Else
 56:                     Header = ComponentData.PipeTransOutputParams(Selected).HeaderNoUnits
 58:                     LoadPipeTransientGraphComboBox(UnitCombo, Selected, Header)
@@ -139,7 +139,7 @@ Partial Friend Class GraphData_Form
         Dim ParamIndex As Integer
         Dim udtThisParameter As OutputParameter
 
-6:      chklst_SolutionsParameters.AFTList.Clear()
+6:      chklst_SolutionsParameters.RENVEVIAList.Clear()
 
         ' Index 1 also admits parameters with DisplayStatus 0. Index 0, or no selection, admits
         ' only DisplayStatus above 0.
@@ -164,7 +164,7 @@ Partial Friend Class GraphData_Form
                             Case 56, 57, 114
                                 'pass
                             Case Else
-                                chklst_SolutionsParameters.AFTListAdd(udtThisParameter.OutputCtrlName, ParamIndex)
+                                chklst_SolutionsParameters.RENVEVIAListAdd(udtThisParameter.OutputCtrlName, ParamIndex)
                         End Select
                     End If
                 Next
@@ -178,7 +178,7 @@ Partial Friend Class GraphData_Form
                             Case 31, 32, 40
                                 'pass
                             Case Else
-                                chklst_SolutionsParameters.AFTListAdd(udtThisParameter.OutputCtrlName, ParamIndex)
+                                chklst_SolutionsParameters.RENVEVIAListAdd(udtThisParameter.OutputCtrlName, ParamIndex)
                         End Select
                     End If
                 Next
@@ -234,7 +234,7 @@ Partial Friend Class GraphData_Form
         Dim udtOutputParam As OutputParameter
         Dim CurrentUnits As String
 
-        Dim ParameterList As AFTComboBox
+        Dim ParameterList As RENVEVIAComboBox
         Dim UnitOnYAxis As SelteVel
 
 
@@ -262,7 +262,7 @@ Partial Friend Class GraphData_Form
         With ParameterList
 22:         If .SelectedIndex < 0 Then Exit Sub
 
-            Selected = .AFTListSelectedValue
+            Selected = .RENVEVIAListSelectedValue
         End With
 
 26:     If Selected = -1 Then
@@ -363,8 +363,8 @@ Partial Friend Class GraphData_Form
         LoadOutputParametersIntoList(cmb_XTSParameterY2, ComponentType, False, True)
         ' Y2 starts on "(none)" with value -1. The parameter handler treats -1 as "no units" and
         ' empties the unit combo.
-        cmb_XTSParameterY2.AFTList.Insert(0, New AFTListItem("(none)", -1))
-        cmb_XTSParameterY2.AFTListSetSelectedItem(-1, True)
+        cmb_XTSParameterY2.RENVEVIAList.Insert(0, New AFTListItem("(none)", -1))
+        cmb_XTSParameterY2.RENVEVIAListSetSelectedItem(-1, True)
 
 
         LoadXTSParameters(cmb_XTSParameterY)
@@ -391,7 +391,7 @@ Partial Friend Class GraphData_Form
     ''' exchanger and tank types take the ID of the first item's output parameter, not the item
     ''' value.
     ''' </summary>
-    Public Sub LoadXTSParameters(cmb As AFTComboBox)
+    Public Sub LoadXTSParameters(cmb As RENVEVIAComboBox)
         Dim Header As String
         Dim CurrentUnits As Integer
         Dim UnitContext As Integer
@@ -566,7 +566,7 @@ Partial Friend Class GraphData_Form
     ''' <summary>
     ''' Selects every item in the list, one index at a time.
     ''' </summary>
-    Private Sub SelectAll(ByRef List1 As AFTListBox)
+    Private Sub SelectAll(ByRef List1 As RENVEVIAListBox)
 
         Dim lidx As Integer
 
@@ -610,7 +610,7 @@ Partial Friend Class GraphData_Form
     ''' Stores PipeObj(Value).Number for each selected item. Value is an index into PipeObj, and
     ''' slots are filled from 1 up.
     ''' </summary>
-    Private Sub GetPipeArrayFromList(ByRef List1 As AFTListBox, ByRef SelectedPipeTags() As Integer, ByRef NumPipes As Integer)
+    Private Sub GetPipeArrayFromList(ByRef List1 As RENVEVIAListBox, ByRef SelectedPipeTags() As Integer, ByRef NumPipes As Integer)
         '--- SelectedPipeTags(0) is the number of pipes
         '    SelectedPipeTags(1..NumPipes) are the pipe array tags (integer)
         Dim lidx As Integer
@@ -633,7 +633,7 @@ Partial Friend Class GraphData_Form
     ''' Only fully checked items count; Indeterminate and Unchecked are both skipped. Here the
     ''' stored value is the list item's Value itself, not a pipe Number.
     ''' </summary>
-    Private Sub GetPipeArrayFromList(ByRef List1 As AFTCheckedListBox, ByRef SelectedPipeTags() As Integer, ByRef NumPipes As Integer)
+    Private Sub GetPipeArrayFromList(ByRef List1 As RENVEVIACheckedListBox, ByRef SelectedPipeTags() As Integer, ByRef NumPipes As Integer)
         '--- SelectedPipeTags(0) is the number of pipes
         '    SelectedPipeTags(1..NumPipes) are the pipe array tags (integer)
         Dim lidx As Integer
@@ -659,7 +659,7 @@ Partial Friend Class GraphData_Form
     ''' Appends to SelectedPipeTags without clearing it first, so the caller's list keeps any
     ''' earlier entries.
     ''' </summary>
-    Private Sub GetPipeListFromList(ByRef List1 As AFTCheckedListBox, ByRef SelectedPipeTags As List(Of Integer))
+    Private Sub GetPipeListFromList(ByRef List1 As RENVEVIACheckedListBox, ByRef SelectedPipeTags As List(Of Integer))
         Dim lidx As Integer
         Dim PIndex As Integer
 
@@ -675,7 +675,7 @@ Partial Friend Class GraphData_Form
     ''' Clears the list first, then adds the pipe Number of each selected item, not the item's raw
     ''' Value.
     ''' </summary>
-    Private Sub GetPipeListFromList(ByRef List1 As AFTListBox, ByRef SelectedPipeTags As List(Of Integer))
+    Private Sub GetPipeListFromList(ByRef List1 As RENVEVIAListBox, ByRef SelectedPipeTags As List(Of Integer))
 
         Dim lidx As Integer
         Dim PIndex As Integer

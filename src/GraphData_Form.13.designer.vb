@@ -9,10 +9,10 @@ Partial Class GraphData_Form
     Friend WithEvents pnl_Slurry As System.Windows.Forms.Panel
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientPipe As System.Windows.Forms.Panel
-    Friend WithEvents tl_TransientPipe As RENVEVIA.NET.Controls.RENVEVIATableLayout
+    Friend WithEvents tl_TransientPipe As RENVEVIATableLayout
     Public WithEvents lbl_TransientPipeDesignAlerts As System.Windows.Forms.Label
-    Public WithEvents cmb_TransientPipeParameters As RENVEVIA.NET.Controls.RENVEVIAComboBox
-    Public WithEvents lbl_TransientPipeParameterY1 As RENVEVIA.NET.Controls.RENVEVIATableLayoutLabelWithButton
+    Public WithEvents cmb_TransientPipeParameters As RENVEVIAComboBox
+    Public WithEvents lbl_TransientPipeParameterY1 As RENVEVIATableLayoutLabelWithButton
     Public WithEvents CHK_TransientPipeDesignAlerts As System.Windows.Forms.CheckBox
     Public WithEvents pnl_TransientPipeSelect As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientPipeSelectBtns As System.Windows.Forms.Panel
@@ -22,10 +22,10 @@ Partial Class GraphData_Form
     Public WithEvents lbl_TransientPipeTimeFrame As System.Windows.Forms.Label
     Public WithEvents pnl_TransientPipeTimes As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientJunction As System.Windows.Forms.Panel
-    Friend WithEvents tl_TransientJunctions As RENVEVIA.NET.Controls.RENVEVIATableLayout
+    Friend WithEvents tl_TransientJunctions As RENVEVIATableLayout
     Public WithEvents lbl_TransientJunctionsDesignAlerts As System.Windows.Forms.Label
-    Public WithEvents cmb_TransientJunctionsParameter As RENVEVIA.NET.Controls.RENVEVIAComboBox
-    Public WithEvents lbl_TransientJunctionsParameterY1 As RENVEVIA.NET.Controls.RENVEVIATableLayoutLabelWithButton
+    Public WithEvents cmb_TransientJunctionsParameter As RENVEVIAComboBox
+    Public WithEvents lbl_TransientJunctionsParameterY1 As RENVEVIATableLayoutLabelWithButton
     Public WithEvents lbl_TransientJunctionsTimeFrame As System.Windows.Forms.Label
     Public WithEvents chk_TransientJunctionsDesignAlerts As System.Windows.Forms.CheckBox
     Public WithEvents pnl_TransientJunctionsSelect As System.Windows.Forms.Panel
@@ -33,11 +33,11 @@ Partial Class GraphData_Form
     Friend WithEvents pnl_TransientJunctionsSelected As System.Windows.Forms.Panel
     Public WithEvents pnl_TransientJunctionsTimeAuto As System.Windows.Forms.Panel
     Friend WithEvents pnl_ForcesAll As System.Windows.Forms.Panel
-    Friend WithEvents tl_Forces As RENVEVIA.NET.Controls.RENVEVIATableLayout
+    Friend WithEvents tl_Forces As RENVEVIATableLayout
     Public WithEvents lbl_ForcesTimeFrame As System.Windows.Forms.Label
     Friend WithEvents Panel28 As System.Windows.Forms.Panel
     Friend WithEvents pnl_ForceSelected As System.Windows.Forms.Panel
-    Public WithEvents chklst_Forces As RENVEVIA.NET.Controls.RENVEVIACheckedListBox
+    Public WithEvents chklst_Forces As RENVEVIACheckedListBox
     Public WithEvents pnl_Forces As System.Windows.Forms.Panel
     Public WithEvents lbl_ForcesSets As System.Windows.Forms.Label
     Friend WithEvents pnl_ForcesBtns As System.Windows.Forms.Panel
@@ -54,11 +54,11 @@ Partial Class GraphData_Form
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents pnl_TransientPipeY1 As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientPipeY2 As System.Windows.Forms.Panel
-    Public WithEvents cmb_TransientPipeParametersY2 As RENVEVIA.NET.Controls.RENVEVIAComboBox
-    Public WithEvents cmb_TransientPipeYUnitsY2 As RENVEVIA.NET.Controls.SelteVel
-    Friend WithEvents RenveviaTableLayout1 As RENVEVIA.NET.Controls.RENVEVIATableLayout
+    Public WithEvents cmb_TransientPipeParametersY2 As RENVEVIAComboBox
+    Public WithEvents cmb_TransientPipeYUnitsY2 As SelteVel
+    Friend WithEvents RenveviaTableLayout1 As RENVEVIATableLayout
     Friend WithEvents pnl_TransientJctY2 As System.Windows.Forms.Panel
-    Public WithEvents cmb_TransientJunctionsParameterY2 As RENVEVIA.NET.Controls.RENVEVIAComboBox
-    Public WithEvents cmb_TransientJunctionsY2Units As RENVEVIA.NET.Controls.SelteVel
+    Public WithEvents cmb_TransientJunctionsParameterY2 As RENVEVIAComboBox
+    Public WithEvents cmb_TransientJunctionsY2Units As SelteVel
     Friend WithEvents pnl_TransientJctY1 As System.Windows.Forms.Panel
 End Class

@@ -196,34 +196,34 @@ Partial Friend Class GraphData_Form
         Dim CurrentYUnits As String
         Select Case GraphType
             Case 0
-                CurrentXUnits = cmb_PvSXUnits.AFTListSelectedNameText
-                CurrentYUnits = cmb_PvSYUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_PvSXUnits.RENVEVIAListSelectedNameText
+                CurrentYUnits = cmb_PvSYUnits.RENVEVIAListSelectedNameText
             Case 1
-                CurrentXUnits = cmb_SystemXUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_SystemXUnits.RENVEVIAListSelectedNameText
                 CurrentYUnits = cmb_SystemYUnits.Text
             Case 2
-                CurrentXUnits = cmb_TransientPipeXUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_TransientPipeXUnits.RENVEVIAListSelectedNameText
                 CurrentYUnits = cmb_TransientPipeYUnits.Text
             Case 3
-                CurrentXUnits = cmb_TransientJunctionsXUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_TransientJunctionsXUnits.RENVEVIAListSelectedNameText
                 CurrentYUnits = cmb_TransientJunctionsYUnits.Text
             Case 4
-                CurrentXUnits = cmb_ProfileXUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_ProfileXUnits.RENVEVIAListSelectedNameText
                 CurrentYUnits = cmb_ProfileYUnits.Text
                 'normally, currentXUnits and CurrentYUnits would change due to change in combobox above.
                 'However, in profile the X axis and the Y axis are linked in accord with the left and right Y axis
                 'A change in the Y axis units then creates a change in the X unit and changes its units to match the left or Right Y axis
             Case 5
-                CurrentXUnits = cmb_GradelineXUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_GradelineXUnits.RENVEVIAListSelectedNameText
                 CurrentYUnits = cmb_GradelineYUnits.Text
             Case 6
-                CurrentXUnits = cmb_SolutionsXUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_SolutionsXUnits.RENVEVIAListSelectedNameText
                 CurrentYUnits = cmb_SolutionsYUnits.Text
             Case 7
-                CurrentXUnits = cmb_XTSXUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_XTSXUnits.RENVEVIAListSelectedNameText
                 CurrentYUnits = cmb_XTSYUnits.Text
             Case 8
-                CurrentXUnits = cmb_SlurryXUnits.AFTListSelectedNameText
+                CurrentXUnits = cmb_SlurryXUnits.RENVEVIAListSelectedNameText
                 CurrentYUnits = cmb_SlurryYUnits.Text
             Case 9
                 CurrentXUnits = cmb_XUnits_Forces.Text
@@ -388,9 +388,9 @@ Partial Friend Class GraphData_Form
                 Load_Force_Units(cmb_YUnits_ForcesY2)
                 ' The Y2 axis starts with a "none" entry whose value is -1; the selection below
                 ' finds it by that value, so both must change together.
-                cmb_YUnits_ForcesY2.AFTList.Insert(0, New AFTListPairItem("none", "none", -1)) 'add none to the start of the force unit names used in the Y2 axis
+                cmb_YUnits_ForcesY2.RENVEVIAList.Insert(0, New AFTListPairItem("none", "none", -1)) 'add none to the start of the force unit names used in the Y2 axis
                 'set to none
-                cmb_YUnits_ForcesY2.AFTListSetSelectedItem(-1, True)
+                cmb_YUnits_ForcesY2.RENVEVIAListSetSelectedItem(-1, True)
 
                 With GRD_ForcesGraphData
                     'Set initial row and column

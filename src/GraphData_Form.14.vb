@@ -320,7 +320,7 @@ Partial Friend Class GraphData_Form
 
     End Sub
 
-    Private Sub Show_ForceVsFrequencyData(Instruction As RENVEVIAGraphFunctions.RENVEVIAGraphInstruction, ByRef ErrorFlag As Boolean)
+    Private Sub Show_ForceVsFrequencyData(Instruction As AFTGraphFunctions.AFTGraphInstruction, ByRef ErrorFlag As Boolean)
 
     End Sub
 

@@ -11,7 +11,6 @@ Partial Class GraphData_Form
     Friend WithEvents lbl_Stacked As Label
     Friend WithEvents tab_PFA As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents Panel9 As Panel
-    Friend WithEvents RenveviaTableLayout4 As RENVEVIATableLayout
     Public WithEvents cmb_PFAPressureUnits As SelteVel
     Public WithEvents lbl_PFAPipeStationSelect As Label
     Public WithEvents pnl_PFAPipeStationSelected As Panel

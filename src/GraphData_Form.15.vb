@@ -15,7 +15,7 @@ Partial Friend Class GraphData_Form
         ' Checked state is saved by item value, not position, because positions change as items
         ' are added and removed below.
         Dim checkedlist As New List(Of Integer)
-        For Each item As RENVEVIAListItem In lst.CheckedItems
+        For Each item As AFTListItem In lst.CheckedItems
             checkedlist.Add(item.Value)
         Next
 

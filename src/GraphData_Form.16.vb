@@ -52,9 +52,9 @@ Partial Class GraphData_Form
                         End If
 
                         If cmb_PvSCurveType.SelectedIndex = 3 Then 'Pump Interstage Bleed
-                            TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Interstage Bleed Pump Curve vs. Flow" & " - " & lst_PvSSinglePumps.AFTListSelectedNameText)
-                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(cmb_PVSFlowType.SelectedIndex)) & " (" & cmb_PvSXUnits.AFTListSelectedNameDisplayText & ")"
-                            TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PressureParameterText(cmb_PvSPressureType.SelectedIndex, 2)) & " (" & cmb_PvSYUnits.AFTListSelectedNameDisplayText & ")"
+                            TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Interstage Bleed Pump Curve vs. Flow" & " - " & lst_PvSSinglePumps.RENVEVIAListSelectedNameText)
+                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(cmb_PVSFlowType.SelectedIndex)) & " (" & cmb_PvSXUnits.RENVEVIAListSelectedNameDisplayText & ")"
+                            TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PressureParameterText(cmb_PvSPressureType.SelectedIndex, 2)) & " (" & cmb_PvSYUnits.RENVEVIAListSelectedNameDisplayText & ")"
                         Else
                             ' The "Compressor/Fan Curve vs." prefix is added only when a pump
                             ' curve exists, otherwise the title starts at "System Curve".
@@ -66,12 +66,12 @@ Partial Class GraphData_Form
                             TempGraphTitle = TempGraphTitle & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "for Compressor/Fan") & " " & ToSTR(JctObj(PCIdxs(1)).Number)
                             ' The flow label is fixed at index 1, the same entry the slurry case
                             ' uses for mass flowrate, whatever flow type is selected.
-                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_PvSXUnits.AFTListSelectedNameDisplayText & ")"
+                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_PvSXUnits.RENVEVIAListSelectedNameDisplayText & ")"
                             TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PressureParameterText(1, 2))
                             ' Units are appended only when present, so an empty "()" never appears
                             ' in this title.
-                            If Not String.IsNullOrEmpty(cmb_PvSYUnits.AFTListSelectedNameDisplayText) Then
-                                TempLeftTitle = TempLeftTitle & " (" & cmb_PvSYUnits.AFTListSelectedNameDisplayText & ")"
+                            If Not String.IsNullOrEmpty(cmb_PvSYUnits.RENVEVIAListSelectedNameDisplayText) Then
+                                TempLeftTitle = TempLeftTitle & " (" & cmb_PvSYUnits.RENVEVIAListSelectedNameDisplayText & ")"
                             End If
 
                         End If
@@ -118,10 +118,10 @@ Partial Class GraphData_Form
 
                         End If
 
-                        TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_PvSXUnits.AFTListSelectedNameDisplayText & ")"
+                        TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_PvSXUnits.RENVEVIAListSelectedNameDisplayText & ")"
                         TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PressureParameterText(1, 2))
-                        If Not String.IsNullOrEmpty(cmb_PvSYUnits.AFTListSelectedNameDisplayText) Then
-                            TempLeftTitle = TempLeftTitle & " (" & cmb_PvSYUnits.AFTListSelectedNameDisplayText & ")"
+                        If Not String.IsNullOrEmpty(cmb_PvSYUnits.RENVEVIAListSelectedNameDisplayText) Then
+                            TempLeftTitle = TempLeftTitle & " (" & cmb_PvSYUnits.RENVEVIAListSelectedNameDisplayText & ")"
                         End If
 
                     End If
@@ -137,10 +137,10 @@ Partial Class GraphData_Form
                     End With
 
                     TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "for Junction") & " " & ToSTR(JctObj(SplinterIdx).Number)
-                    TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_SystemXUnits.AFTListSelectedNameDisplayText & ")"
+                    TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_SystemXUnits.RENVEVIAListSelectedNameDisplayText & ")"
                     TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PressureParameterText(1, 2))
-                    If Not String.IsNullOrEmpty(cmb_SystemYUnits.AFTListSelectedNameDisplayText) Then
-                        TempLeftTitle = TempLeftTitle & " (" & cmb_SystemYUnits.AFTListSelectedNameDisplayText & ")"
+                    If Not String.IsNullOrEmpty(cmb_SystemYUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        TempLeftTitle = TempLeftTitle & " (" & cmb_SystemYUnits.RENVEVIAListSelectedNameDisplayText & ")"
                     End If
 
                 Case formusageEnum.formusageTransientWHPipeData
@@ -149,18 +149,18 @@ Partial Class GraphData_Form
                     With cmb_TransientJunctionsParameter
                         ' The parameter is looked up by the list's selected value, not its index.
                         ' OutputCtrlName is used without a GetLangString lookup.
-                        TempStr = JctTransGraphOutputParams(cmb_TransientJunctionsParameter.AFTListSelectedValue).OutputCtrlName
+                        TempStr = JctTransGraphOutputParams(cmb_TransientJunctionsParameter.RENVEVIAListSelectedValue).OutputCtrlName
                     End With
                     TempGraphTitle = TempStr & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "vs.") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Time")
                     TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Time")
                     ' UnitsExist gates the parenthesised unit, so a graph with no time unit shows
                     ' only "Time".
-                    If UnitsExist(cmb_TransientJunctionsXUnits.AFTListSelectedNameDisplayText) Then
-                        TempBottomTitle = TempBottomTitle & " " & AddParen(cmb_TransientJunctionsXUnits.AFTListSelectedNameDisplayText, False)
+                    If UnitsExist(cmb_TransientJunctionsXUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        TempBottomTitle = TempBottomTitle & " " & AddParen(cmb_TransientJunctionsXUnits.RENVEVIAListSelectedNameDisplayText, False)
                     End If
                     TempLeftTitle = TempStr
-                    If UnitsExist(cmb_TransientJunctionsYUnits.AFTListSelectedNameDisplayText) Then
-                        TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_TransientJunctionsYUnits.AFTListSelectedNameDisplayText, False)
+                    If UnitsExist(cmb_TransientJunctionsYUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_TransientJunctionsYUnits.RENVEVIAListSelectedNameDisplayText, False)
                     End If
 
                 Case formusageEnum.formusageGraphProfile
@@ -170,20 +170,20 @@ Partial Class GraphData_Form
                     TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, TempStr) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "vs.") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow Length")
                     TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, TempStr)
 
-                    If Not String.IsNullOrEmpty(cmb_ProfileYUnits.AFTListSelectedNameDisplayText) Then
-                        TempLeftTitle = TempLeftTitle & " (" & cmb_ProfileYUnits.AFTListSelectedNameDisplayText & ")"
+                    If Not String.IsNullOrEmpty(cmb_ProfileYUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        TempLeftTitle = TempLeftTitle & " (" & cmb_ProfileYUnits.RENVEVIAListSelectedNameDisplayText & ")"
                     End If
 
-                    TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow Length") & " (" & cmb_ProfileXUnits.AFTListSelectedNameDisplayText & ")"
+                    TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow Length") & " (" & cmb_ProfileXUnits.RENVEVIAListSelectedNameDisplayText & ")"
                     ' A value of -1 means no second Y parameter, and TempRightTitle is then left
                     ' with whatever value it already had.
-                    If cmb_ProfileParametersY2.AFTListSelectedValue > -1 Then
+                    If cmb_ProfileParametersY2.RENVEVIAListSelectedValue > -1 Then
 
-                        TempStr = PipeProfileParameters(cmb_ProfileParametersY2.AFTListSelectedValue).Description
+                        TempStr = PipeProfileParameters(cmb_ProfileParametersY2.RENVEVIAListSelectedValue).Description
                         TempStr = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, TempStr)
                         TempRightTitle = TempStr
-                        If UnitsExist(cmb_ProfileY2Units.AFTListSelectedNameText) Then
-                            TempRightTitle = TempRightTitle & " " & AddParen(cmb_ProfileY2Units.AFTListSelectedNameText, False)
+                        If UnitsExist(cmb_ProfileY2Units.RENVEVIAListSelectedNameText) Then
+                            TempRightTitle = TempRightTitle & " " & AddParen(cmb_ProfileY2Units.RENVEVIAListSelectedNameText, False)
                         End If
                     End If
 
@@ -193,8 +193,8 @@ Partial Class GraphData_Form
                     TempStr = PipeProfileParameters(chklst_GradelineParameters.CheckedItems.Item(0).Value).Description
                     TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, TempStr) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "vs.") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow Length")
 
-                    TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, TempStr) & " (" & cmb_GradelineYUnits.AFTListSelectedNameDisplayText & ")"
-                    TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow Length") & " (" & cmb_GradelineXUnits.AFTListSelectedNameDisplayText & ")"
+                    TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, TempStr) & " (" & cmb_GradelineYUnits.RENVEVIAListSelectedNameDisplayText & ")"
+                    TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow Length") & " (" & cmb_GradelineXUnits.RENVEVIAListSelectedNameDisplayText & ")"
 
                 Case formusageEnum.formusageGraphSolutions
                     ' Index 0 is pipes and any other index is junctions. The checked values index
@@ -214,8 +214,8 @@ Partial Class GraphData_Form
                         TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Junction Number")
                     End If
                     TempLeftTitle = TempStr
-                    If Not String.IsNullOrEmpty(cmb_SolutionsYUnits.AFTListSelectedNameDisplayText) Then
-                        TempLeftTitle = TempLeftTitle & " (" & cmb_SolutionsYUnits.AFTListSelectedNameDisplayText & ")"
+                    If Not String.IsNullOrEmpty(cmb_SolutionsYUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        TempLeftTitle = TempLeftTitle & " (" & cmb_SolutionsYUnits.RENVEVIAListSelectedNameDisplayText & ")"
                     End If
 
 
@@ -245,17 +245,17 @@ Partial Class GraphData_Form
                     Dim Y2Str As String = ""
                     TempGraphTitle = TempStr
                     TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Time")
-                    If UnitsExist(cmb_XTSXUnits.AFTListSelectedNameDisplayText) Then
-                        TempBottomTitle = TempBottomTitle & " " & AddParen(cmb_XTSXUnits.AFTListSelectedNameDisplayText, False)
+                    If UnitsExist(cmb_XTSXUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        TempBottomTitle = TempBottomTitle & " " & AddParen(cmb_XTSXUnits.RENVEVIAListSelectedNameDisplayText, False)
                     End If
 
                     TempLeftTitle = TempStr
-                    If UnitsExist(cmb_XTSYUnits.AFTListSelectedNameDisplayText) Then
-                        TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_XTSYUnits.AFTListSelectedNameDisplayText, False)
+                    If UnitsExist(cmb_XTSYUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_XTSYUnits.RENVEVIAListSelectedNameDisplayText, False)
                     End If
 
                     ' -1 means no second parameter is chosen, and Y2Str then stays "".
-                    If cmb_XTSParameterY2.AFTListSelectedValue <> -1 Then
+                    If cmb_XTSParameterY2.RENVEVIAListSelectedValue <> -1 Then
 
                         With cmb_XTSParameterY2
                             ' The item is read through SelectedIndex, while the test above uses
@@ -279,8 +279,8 @@ Partial Class GraphData_Form
                         End With
                         Y2Str = TempStr
                         TempRightTitle = TempStr
-                        If UnitsExist(cmb_XTSY2Units.AFTListSelectedNameDisplayText) Then
-                            TempRightTitle = TempRightTitle & " " & AddParen(cmb_XTSY2Units.AFTListSelectedNameDisplayText, False)
+                        If UnitsExist(cmb_XTSY2Units.RENVEVIAListSelectedNameDisplayText) Then
+                            TempRightTitle = TempRightTitle & " " & AddParen(cmb_XTSY2Units.RENVEVIAListSelectedNameDisplayText, False)
                         End If
                     End If
                     ' This gives e.g. "Pressure vs. Time" with one parameter, or "Pressure,
@@ -308,21 +308,21 @@ Partial Class GraphData_Form
                     ' flowrate.
                     Select Case cmb_SlurryFlowParameter.Text
                         Case "Mass Flowrate"
-                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_SlurryXUnits.AFTListSelectedNameDisplayText & ")"
+                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_SlurryXUnits.RENVEVIAListSelectedNameDisplayText & ")"
                         Case "Velocity"
-                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(2)) & " (" & cmb_SlurryXUnits.AFTListSelectedNameDisplayText & ")"
+                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(2)) & " (" & cmb_SlurryXUnits.RENVEVIAListSelectedNameDisplayText & ")"
                         Case "Volumetric Flowrate"
-                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(0)) & " (" & cmb_SlurryXUnits.AFTListSelectedNameDisplayText & ")"
+                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(0)) & " (" & cmb_SlurryXUnits.RENVEVIAListSelectedNameDisplayText & ")"
                         Case "8V/D"
                             ' 8V/D is a reciprocal quantity, so the unit is shown raised to -1,
                             ' e.g. a unit "s" gives "(s^-1)".
-                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "8V/D") & " (" & cmb_SlurryXUnits.AFTListSelectedNameDisplayText & "^-1)"
+                            TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "8V/D") & " (" & cmb_SlurryXUnits.RENVEVIAListSelectedNameDisplayText & "^-1)"
                     End Select
 
                     ' The combo's displayed text serves directly as the translation key for the
                     ' pressure label.
                     TempStr = cmb_SlurryPressureParameter.Text
-                    TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, TempStr) & " (" & cmb_SlurryYUnits.AFTListSelectedNameDisplayText & ")"
+                    TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, TempStr) & " (" & cmb_SlurryYUnits.RENVEVIAListSelectedNameDisplayText & ")"
 
                 Case formusageEnum.formusageTransientWHForceData
                     TempStr = "Force"
@@ -346,12 +346,12 @@ Partial Class GraphData_Form
 
                     ' Pressure units are shown alone, or as pressure per flow when a flow unit
                     ' also exists, e.g. units "a" and "b" give "(a/b)".
-                    If UnitsExist(cmb_PFAPressureUnits.AFTListSelectedNameDisplayText) Then
-                        If UnitsExist(cmb_PFAFlowUnits.AFTListSelectedNameDisplayText) Then
-                            TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_PFAPressureUnits.AFTListSelectedNameDisplayText & "/" & cmb_PFAFlowUnits.AFTListSelectedNameDisplayText, False)
+                    If UnitsExist(cmb_PFAPressureUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        If UnitsExist(cmb_PFAFlowUnits.RENVEVIAListSelectedNameDisplayText) Then
+                            TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_PFAPressureUnits.RENVEVIAListSelectedNameDisplayText & "/" & cmb_PFAFlowUnits.RENVEVIAListSelectedNameDisplayText, False)
 
                         Else
-                            TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_PFAPressureUnits.AFTListSelectedNameDisplayText, False)
+                            TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_PFAPressureUnits.RENVEVIAListSelectedNameDisplayText, False)
 
                         End If
                     End If
@@ -363,8 +363,8 @@ Partial Class GraphData_Form
                     TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Amplitude Peak-to-Peak")
 
                     ' This mode reads only the PFA pressure unit, with no flow unit.
-                    If UnitsExist(cmb_PFAPressureUnits.AFTListSelectedNameDisplayText) Then
-                        TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_PFAPressureUnits.AFTListSelectedNameDisplayText, False)
+                    If UnitsExist(cmb_PFAPressureUnits.RENVEVIAListSelectedNameDisplayText) Then
+                        TempLeftTitle = TempLeftTitle & " " & AddParen(cmb_PFAPressureUnits.RENVEVIAListSelectedNameDisplayText, False)
                     End If
 
             End Select

@@ -152,7 +152,7 @@ Partial Friend Class GraphData_Form
                 ' l keeps counting across scenarios, so each scenario's pipe, alert and Y2
                 ' titles follow the previous scenario's block.
                 For Each ScenarioIDXExisitng In ScenarioIDXsExisting
-                    For Each ctl As RENVEVIAListItem In lst_TransientPipeSections.Items
+                    For Each ctl As AFTListItem In lst_TransientPipeSections.Items
                         ' Item names start with the pipe number, prefixed by P, and end with
                         ' station text after a tab. The text after the tab becomes the station
                         ' label unless the name marks the inlet or outlet.
@@ -163,9 +163,9 @@ Partial Friend Class GraphData_Form
                         ' so the name goes through ToUpperRENVEVIA before it is matched against
                         ' the upper-case keys. The inlet is always station 0 and the outlet is
                         ' labeled with NUM_PI.
-                        If ToUpperRENVEVIA(ctl.Name).Contains("INLET") Then
+                        If ToUpperAFT(ctl.Name).Contains("INLET") Then
                             TempStr = ", Sta. 0 (Inlet)"
-                        ElseIf ToUpperRENVEVIA(ctl.Name).Contains("OUTLET") Then
+                        ElseIf ToUpperAFT(ctl.Name).Contains("OUTLET") Then
                             TempStr = ", Sta. " & NUM_PI.ToString & " (Outlet)"
                         Else
                             TempStr = ", Sta. " & ctl.Name.Substring(ctl.Name.IndexOf(Chr(9)) + 1)
@@ -206,12 +206,12 @@ Partial Friend Class GraphData_Form
 
                     'now y2
                     If cmb_TransientPipeParametersY2.RENVEVIAListSelectedValue > -1 Then
-                        For Each ctl As RENVEVIAListItem In lst_TransientPipeSections.Items
+                        For Each ctl As AFTListItem In lst_TransientPipeSections.Items
                             JctNum = CInt(ctl.Name.Replace("P", "").Substring(0, ctl.Name.IndexOf(Chr(9))))
                             NUM_PI = PipeObj(PipeIndexFromTag(JctNum)).NSections
-                            If ToUpperRENVEVIA(ctl.Name).Contains("INLET") Then
+                            If ToUpperAFT(ctl.Name).Contains("INLET") Then
                                 TempStr = ", Sta. 0 (Inlet)"
-                            ElseIf ToUpperRENVEVIA(ctl.Name).Contains("OUTLET") Then
+                            ElseIf ToUpperAFT(ctl.Name).Contains("OUTLET") Then
                                 TempStr = ", Sta. " & NUM_PI.ToString & " (Outlet)"
                             Else
                                 TempStr = ", Sta. " & ctl.Name.Substring(ctl.Name.IndexOf(Chr(9)) + 1)
@@ -299,7 +299,7 @@ Partial Friend Class GraphData_Form
                 ' scenarios.
                 For Each ScenarioIDXExisitng In ScenarioIDXsExisting
 
-                    For Each ctl As RENVEVIAListItem In lst_TransientJunctions.Items
+                    For Each ctl As AFTListItem In lst_TransientJunctions.Items
                         JctNum = ctl.Value
                         k = JctIndexFromTag(JctNum)
                         Graphics.NumSetTitles(l) = cmb_TransientJunctionsParameter.RENVEVIAListSelectedNameText & " - " & JctObj(k).NumberAndName(True, 1, True)
@@ -322,7 +322,7 @@ Partial Friend Class GraphData_Form
                     ' Y2 titles are added only when an entry after the first is selected in
                     ' the Y2 combo.
                     If cmb_TransientJunctionsParameterY2.SelectedIndex > 0 Then
-                        For Each ctl As RENVEVIAListItem In lst_TransientJunctions.Items
+                        For Each ctl As AFTListItem In lst_TransientJunctions.Items
                             JctNum = ctl.Value
                             k = JctIndexFromTag(JctNum)
                             Graphics.NumSetTitles(l) = cmb_TransientJunctionsParameterY2.RENVEVIAListSelectedNameText & " - " & JctObj(k).NumberAndName(True, 1, True)

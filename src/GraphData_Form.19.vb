@@ -106,24 +106,24 @@ Partial Friend Class GraphData_Form
         Dim PreferredUnits As String
         Dim CustomUnitNames As Dictionary(Of Integer, String)
         With Me.cmb_ProfileParameters
-            .AFTList.Clear()
+            .RENVEVIAList.Clear()
             Me.tvw_ProfileParameters.ParametersClear()
             Me.tvw_ProfileParameters.AFTDefaultParameter = PipeParamEnum.pipeparamSegmentVelocity
             For I = 0 To NumPipeProfileParameters - 1
                 ReturnString = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO,
                                                      PipeProfileParameters(I).Description, "", "", "", "", "", "")
-                .AFTListAdd(ReturnString, I)
+                .RENVEVIAListAdd(ReturnString, I)
                 UnitType = PipeOutputParams(PipeProfileParameters(I).InletPipeOutputType).UnitType
                 Me.tvw_ProfileParameters.ParametersAdd(ReturnString, I, UnitType)
             Next I
         End With
         With Me.cmb_ProfileParametersY2
-            .AFTList.Clear()
+            .RENVEVIAList.Clear()
             ' The Y2 list starts with "(none)" valued -1, so its positions are one ahead of
             ' cmb_ProfileParameters. Item values, not positions, carry the parameter index.
-            .AFTListAdd("(none)", -1)
+            .RENVEVIAListAdd("(none)", -1)
             For I = 0 To NumPipeProfileParameters - 1
-                .AFTListAdd(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO,
+                .RENVEVIAListAdd(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO,
                                                      PipeProfileParameters(I).Description, "", "", "", "", "", ""), I)
             Next I
         End With
@@ -212,22 +212,22 @@ Partial Friend Class GraphData_Form
     Friend Sub LoadTransientTypes()
         Me.cmb_XTSTypes.BindStart()
         With Me.cmb_XTSTypes
-            .AFTList.Clear()
+            .RENVEVIAList.Clear()
             ' Pipes and general junctions are always offered. Other types appear only when the
             ' model contains at least one such component.
-            .AFTListAdd("Pipes", objtypesEnum.objtypePipeTransient)
-            .AFTListAdd("Junctions (General)", objtypesEnum.objtypeJctTransient)
-            If ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeCOMPRESSOR) > 0 Then .AFTListAdd("Compressors/Fans", objtypesEnum.objtypePumpTransient)
+            .RENVEVIAListAdd("Pipes", objtypesEnum.objtypePipeTransient)
+            .RENVEVIAListAdd("Junctions (General)", objtypesEnum.objtypeJctTransient)
+            If ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeCOMPRESSOR) > 0 Then .RENVEVIAListAdd("Compressors/Fans", objtypesEnum.objtypePumpTransient)
             ' Valves are offered if any of the five valve component types is present.
             If (ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeVALVE_BV) +
             ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeVALVE_GV) +
             ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeVALVE_NV) +
             ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeVALVE_CV) +
-            ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeVALVE_PRV)) > 0 Then .AFTListAdd("Valves", objtypesEnum.objtypeValveTransient)
-            If ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeHEATEX) > 0 Then .AFTListAdd("Heat Exchangers", objtypesEnum.objtypeHexTransient)
-            If ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeRESERVOIR) > 0 Then .AFTListAdd("Tanks", objtypesEnum.objtypeTankTransient)
+            ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeVALVE_PRV)) > 0 Then .RENVEVIAListAdd("Valves", objtypesEnum.objtypeValveTransient)
+            If ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeHEATEX) > 0 Then .RENVEVIAListAdd("Heat Exchangers", objtypesEnum.objtypeHexTransient)
+            If ComponentData.NumberOfComponentTypes(CompTypeEnum.comptypeRESERVOIR) > 0 Then .RENVEVIAListAdd("Tanks", objtypesEnum.objtypeTankTransient)
             ' The selection always starts on Pipes, whatever was selected before.
-            .SelectedIndex = Me.cmb_XTSTypes.AFTListGetIndex(objtypesEnum.objtypePipeTransient)
+            .SelectedIndex = Me.cmb_XTSTypes.RENVEVIAListGetIndex(objtypesEnum.objtypePipeTransient)
         End With
         Me.cmb_XTSTypes.BindEnd()
     End Sub

@@ -12,7 +12,7 @@ Partial Class GraphData_Form
     Public WithEvents opt_XTSTimeRange_AllTimes As RadioButton
     Public WithEvents txt_XTSTimeRangeStop As TextBox
     Public WithEvents txt_XTSTimeRangeStart As TextBox
-    Public WithEvents chklst_XTSObjects As AFTCheckedListBox
+    Public WithEvents chklst_XTSObjects As RENVEVIACheckedListBox
     Public WithEvents btn_XTSObjects_Special As Button
     Public WithEvents btn_XTSObjects_All As Button
     Public WithEvents btn_XTSObjects_None As Button
@@ -28,11 +28,11 @@ Partial Class GraphData_Form
     Public WithEvents chk_SlurryShowWaterCurve As CheckBox
     Public WithEvents cmb_SlurryXUnits As SelteVel
     Public WithEvents cmb_SlurryYUnits As SelteVel
-    Public WithEvents cmb_SlurryFlowParameter As AFTComboBox
-    Public WithEvents cmb_SlurryPressureParameter As AFTComboBox
+    Public WithEvents cmb_SlurryFlowParameter As RENVEVIAComboBox
+    Public WithEvents cmb_SlurryPressureParameter As RENVEVIAComboBox
     Public WithEvents txt_SlurryStart As TextBox
     Public WithEvents txt_SlurryEnd As TextBox
-    Public WithEvents cmb_SlurryDataPoints As AFTComboBox
+    Public WithEvents cmb_SlurryDataPoints As RENVEVIAComboBox
     Public WithEvents lbl_SlurryStartSystemCurve As Label
     Public WithEvents lbl_SlurryOperatingPointHeader As Label
     Public WithEvents lbl_SlurryVsmHeader As Label

@@ -29,7 +29,7 @@ Partial Friend Class GraphData_Form : Inherits System.Windows.Forms.Form
 
     Private TransientDataExists As Boolean = False
     Private LoadingGraphAnnotation As Boolean = False
-    Private tip As New RENVEVIATooltipHTML2, lasttip As String = ""
+    Private tip As New AFTTooltipHTML2, lasttip As String = ""
     Friend tt As New ToolTip, currentToolTipText As String = ""
     ''' <summary>
     ''' Set it back to False once the programmatic change is done, or user checks will be ignored

@@ -638,7 +638,7 @@ Partial Friend Class GraphData_Form
                 For i = 1 To NumPumpsWithFlow
                     ' Types 0 to 2 list only pumps whose DownstreamJctForTakeoffCalcs is -1; type
                     ' 3 takes only those above 0.
-                    If PumpData(i).DownstreamJctForTakeoffCalcs = -1 Then .AFTListAdd _
+                    If PumpData(i).DownstreamJctForTakeoffCalcs = -1 Then .RENVEVIAListAdd _
                         (PumpData(i).ListString, CInt((PumpData(i).Number)))
                 Next
                 .BindEnd()
@@ -673,7 +673,7 @@ Partial Friend Class GraphData_Form
                 .BindStart()
 
                 For i = 1 To NumPumpsWithFlow
-                    If PumpData(i).DownstreamJctForTakeoffCalcs = -1 Then .AFTListAdd _
+                    If PumpData(i).DownstreamJctForTakeoffCalcs = -1 Then .RENVEVIAListAdd _
                         (PumpData(i).ListString, CInt((PumpData(i).Number)))
                 Next
 
@@ -698,7 +698,7 @@ Partial Friend Class GraphData_Form
                     .Visible = True
                     .BindStart()
                     For i = 1 To NumPumpsWithFlow
-                        If PumpData(i).DownstreamJctForTakeoffCalcs = -1 Then .AFTListAdd _
+                        If PumpData(i).DownstreamJctForTakeoffCalcs = -1 Then .RENVEVIAListAdd _
                             (PumpData(i).ListString, CInt((PumpData(i).Number)))
                     Next
                     .BindEnd()
@@ -724,7 +724,7 @@ Partial Friend Class GraphData_Form
                             Dim UpstreamJct As Integer = JctIndexFromTag _
                                 (PumpData(i).DownstreamJctForTakeoffCalcs)
 
-                            .AFTListAdd _
+                            .RENVEVIAListAdd _
                                 (JctObj(JctIndexFromTag(PumpData(i).Number)).NumberAndName(True, 1, False) _
                                  & "/" & JctObj(UpstreamJct).NumberAndName(True, 1, False), CInt(PumpData(i).Number))
                         End If

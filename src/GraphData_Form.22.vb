@@ -83,7 +83,7 @@ Partial Class GraphData_Form
                     ' Index 0 of the snapshot is never restored, because the loop starts at 1.
                     For i = 1 To GlobalDeclarations.MaxPipeIndex
                         If TempList(i) = True Then
-                            j = chklst_ProfilePipes.AFTListGetIndex(i)
+                            j = chklst_ProfilePipes.RENVEVIAListGetIndex(i)
                             If j >= 0 Then
                                 .SetItemChecked(j, True)
                             End If
@@ -160,7 +160,7 @@ Partial Class GraphData_Form
                 With chklst_ProfilePipes
                     For i = 1 To GlobalDeclarations.MaxPipeIndex
                         If TempList(i) = True Then
-                            j = chklst_ProfilePipes.AFTListGetIndex(i)
+                            j = chklst_ProfilePipes.RENVEVIAListGetIndex(i)
                             If j >= 0 Then
                                 .SetItemChecked(j, True)
                             End If
@@ -232,7 +232,7 @@ Partial Class GraphData_Form
                 With chklst_ProfilePipes
                     For i = 1 To GlobalDeclarations.MaxPipeIndex
                         If TempList(i) = True Then
-                            j = chklst_ProfilePipes.AFTListGetIndex(i)
+                            j = chklst_ProfilePipes.RENVEVIAListGetIndex(i)
                             If j >= 0 Then
                                 .SetItemChecked(j, True)
                             End If
@@ -323,7 +323,7 @@ Partial Class GraphData_Form
             With chklst_ProfilePipes
                 For i = 1 To GlobalDeclarations.MaxPipeIndex
                     If TempList(i) = True Then
-                        j = chklst_ProfilePipes.AFTListGetIndex(i)
+                        j = chklst_ProfilePipes.RENVEVIAListGetIndex(i)
                         If j >= 0 Then
                             .SetItemChecked(j, True)
                         End If

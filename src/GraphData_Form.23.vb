@@ -20,7 +20,7 @@ Partial Friend Class GraphData_Form
             Dim SelectedGroup() As Boolean = Nothing
             If LoadFlag = False Then
                 ReDim SelectedPipe(MaxPipeIndex)
-                Dim Chklst As AFTCheckedListBox = chklst_GradelinePipes
+                Dim Chklst As RENVEVIACheckedListBox = chklst_GradelinePipes
                 For I As Integer = 0 To Chklst.Items.Count - 1
                     Try
                         ' The item's Value is used as the pipe number indexing SelectedPipe, which
@@ -77,7 +77,7 @@ Partial Friend Class GraphData_Form
                     ' for which AFTListGetIndex returns a negative index are passed over.
                     For I As Integer = 1 To MaxPipeIndex
                         If SelectedPipe(I) = True Then
-                            Dim Index As Integer = chklst_GradelinePipes.AFTListGetIndex(I)
+                            Dim Index As Integer = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
                             If Index >= 0 Then .SetItemChecked(Index, True)
                         End If
                     Next
@@ -117,7 +117,7 @@ Partial Friend Class GraphData_Form
             ' same flag.
             If LoadFlag = False Then
                 ReDim SelectedPipe(MaxPipeIndex)
-                Dim Chklst As AFTCheckedListBox = chklst_GradelinePipes
+                Dim Chklst As RENVEVIACheckedListBox = chklst_GradelinePipes
                 For I As Integer = 0 To Chklst.Items.Count - 1
                     Try
                         SelectedPipe(CInt(chklst_GradelinePipes.Items.Item(I).Value)) = Chklst.GetItemChecked(I)
@@ -156,7 +156,7 @@ Partial Friend Class GraphData_Form
                 With chklst_GradelinePipes
                     For I As Integer = 1 To MaxPipeIndex
                         If SelectedPipe(I) = True Then
-                            Dim Index As Integer = chklst_GradelinePipes.AFTListGetIndex(I)
+                            Dim Index As Integer = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
                             If Index >= 0 Then .SetItemChecked(Index, True)
                         End If
                     Next
@@ -193,7 +193,7 @@ Partial Friend Class GraphData_Form
             Dim SelectedGroup() As Boolean = Nothing
             If LoadFlag = False Then
                 ReDim SelectedPipe(MaxPipeIndex)
-                Dim Chklst As AFTCheckedListBox = chklst_GradelinePipes
+                Dim Chklst As RENVEVIACheckedListBox = chklst_GradelinePipes
                 For I As Integer = 0 To Chklst.Items.Count - 1
                     Try
                         ' Values at or above SelectedPipe.Length are skipped here instead of
@@ -241,7 +241,7 @@ Partial Friend Class GraphData_Form
                 With chklst_GradelinePipes
                     For I As Integer = 1 To MaxPipeIndex
                         If SelectedPipe(I) = True Then
-                            Dim Index As Integer = chklst_GradelinePipes.AFTListGetIndex(I)
+                            Dim Index As Integer = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
                             If Index >= 0 Then .SetItemChecked(Index, True)
                         End If
                     Next
@@ -272,7 +272,7 @@ Partial Friend Class GraphData_Form
             Dim SelectedGroup() As Boolean = Nothing
             If LoadFlag = False Then
                 ReDim SelectedPipe(MaxPipeIndex)
-                Dim Chklst As AFTCheckedListBox = chklst_GradelinePipes
+                Dim Chklst As RENVEVIACheckedListBox = chklst_GradelinePipes
                 For I As Integer = 0 To Chklst.Items.Count - 1
                     Try
                         SelectedPipe(CInt(chklst_GradelinePipes.Items.Item(I).Value)) = Chklst.GetItemChecked(I)
@@ -312,7 +312,7 @@ Partial Friend Class GraphData_Form
                 With chklst_GradelinePipes
                     For I As Integer = 1 To MaxPipeIndex
                         If SelectedPipe(I) = True Then
-                            Dim Index As Integer = chklst_GradelinePipes.AFTListGetIndex(I)
+                            Dim Index As Integer = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
                             If Index >= 0 Then .SetItemChecked(Index, True)
                         End If
                     Next
@@ -342,7 +342,7 @@ Partial Friend Class GraphData_Form
             Dim SelectedGroup() As Boolean = Nothing
             If LoadFlag = False Then
                 ReDim SelectedPipe(MaxPipeIndex)
-                Dim Chklst As AFTCheckedListBox = chklst_GradelinePipes
+                Dim Chklst As RENVEVIACheckedListBox = chklst_GradelinePipes
                 For I As Integer = 0 To Chklst.Items.Count - 1
                     Try
                         SelectedPipe(CInt(chklst_GradelinePipes.Items.Item(I).Value)) = Chklst.GetItemChecked(I)
@@ -382,7 +382,7 @@ Partial Friend Class GraphData_Form
                 With chklst_GradelinePipes
                     For I As Integer = 1 To MaxPipeIndex
                         If SelectedPipe(I) = True Then
-                            Dim Index As Integer = chklst_GradelinePipes.AFTListGetIndex(I)
+                            Dim Index As Integer = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
                             If Index >= 0 Then .SetItemChecked(Index, True)
                         End If
                     Next
@@ -414,7 +414,7 @@ Partial Friend Class GraphData_Form
         Dim SelectedGroup() As Boolean = Nothing
         If LoadFlag = False Then
             ReDim SelectedPipe(MaxPipeIndex)
-            Dim Chklst As AFTCheckedListBox = chklst_GradelinePipes
+            Dim Chklst As RENVEVIACheckedListBox = chklst_GradelinePipes
             For I As Integer = 0 To Chklst.Items.Count - 1
                 Try
                     SelectedPipe(CInt(chklst_GradelinePipes.Items.Item(I).Value)) = Chklst.GetItemChecked(I)
@@ -453,7 +453,7 @@ Partial Friend Class GraphData_Form
             With chklst_GradelinePipes
                 For I As Integer = 1 To MaxPipeIndex
                     If SelectedPipe(I) = True Then
-                        Dim Index As Integer = chklst_GradelinePipes.AFTListGetIndex(I)
+                        Dim Index As Integer = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
                         If Index >= 0 Then .SetItemChecked(Index, True)
                     End If
                 Next

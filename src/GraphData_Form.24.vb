@@ -470,7 +470,7 @@ Partial Friend Class GraphData_Form
 
         LoadOutputParametersIntoList(cmb_XTSParameterY2, ParameterType, True, False)
         'adding a  blank item to the Y2 list
-        cmb_XTSParameterY2.RENVEVIAList.Insert(0, New RENVEVIAListItem("(none)", -1))
+        cmb_XTSParameterY2.RENVEVIAList.Insert(0, New AFTListItem("(none)", -1))
         cmb_XTSParameterY2.RENVEVIAListSetSelectedItem(-1, True)
 
         LoadXTSParameters(cmb_XTSParameterY)

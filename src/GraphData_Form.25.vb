@@ -16,11 +16,11 @@ Imports DevExpress.Utils.Menu
 Imports DevExpress.XtraSpreadsheet.Control
 Imports DevExpress.XtraSpreadsheet.Localization
 Imports DevExpress.XtraTab
-Imports CommonControls
+Imports CodeBase.CommonControls
 Imports DevExpress.XtraPrinting
 Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraExport.Helpers
-Imports RENVEVIAGraphFunctions
+Imports CodeBase.AFTGraphFunctions
 Imports DevExpress.Spreadsheet.DefinedNames
 Imports DevExpress.XtraBars.Docking2010.Views
 Imports System.Windows.Forms.DataVisualization.Charting
@@ -191,7 +191,7 @@ Partial Class GraphData_Form
             ' so old entries must be removed before the loop adds new ones.
             GlobalDeclarations.FORMGraph.docGraphTiler.GraphsAndChildren.Clear()
             GlobalDeclarations.FORMGraph.clear(False)
-            Dim renveviaGraphDataList As List(Of RENVEVIAGraphData) = BuildRENVEVIAGraphData()
+            Dim renveviaGraphDataList As List(Of AFTGraphData) = BuildAFTGraphData()
 
             Dim bFirstTime As Boolean = True
             Dim MyGraph As Graph_UC = GlobalDeclarations.FORMGraph
@@ -203,7 +203,7 @@ Partial Class GraphData_Form
             ' note at 309.
             Dim maxSkipped As Integer = 1
 
-            For Each aftgraphdata As RENVEVIAGraphData In renveviaGraphDataList
+            For Each aftgraphdata As AFTGraphData In renveviaGraphDataList
                 FormatIndexList.Add(aftgraphdata.FormatIndex)
                 If bFirstTime Then
 
@@ -213,7 +213,7 @@ Partial Class GraphData_Form
                         FORMGraph.AnimationGraph = DirectCast(aftgraphdata, RENVEVIAAnimatedGraphData)
                         DirectCast(aftgraphdata, RENVEVIAAnimatedGraphData).Plot(FORMGraph, 0, False)
                         'if the aggregator is SOLVER, then set the smallest increment that is allowed to make a jump, otherwise UI gets clunky
-                        If DirectCast(aftgraphdata.GraphInstruction, RENVEVIAGraphInstruction_Standard).AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.Solver Then
+                        If DirectCast(aftgraphdata.GraphInstruction, AFTGraphInstruction_Standard).AnimateMode = AFTGraphInstruction_Standard.AnimationMode.Solver Then
                             Try
                                 If FORMGraph.docGraphTiler.ControllerGraph IsNot Nothing Then
                                     If FORMGraph.docGraphTiler.ControllerGraph.sld_AnimateSpeed.Value > FORMGraph.docGraphTiler.RepositoryItemZoomTrackBar2.Middle Then

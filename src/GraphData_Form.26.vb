@@ -88,8 +88,8 @@ Partial Friend Class GraphData_Form
                 End If
                 DataGraphSet.ShowSteadyState = chk_GradelineSteadyState.Checked
                 DataGraphSet.ShowDesignAlerts = chk_GradelineDesignAlerts.Checked
-                DataGraphSet.XUnits = cmb_GradelineXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_GradelineYUnits.AFTListSelectedNameText
+                DataGraphSet.XUnits = cmb_GradelineXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_GradelineYUnits.RENVEVIAListSelectedNameText
                 DataGraphSet.FlowType = cmb_GradelineAnimationTimeUnits.SelectedIndex
 
             Case formusageEnum.formusageGraphProfile
@@ -108,8 +108,8 @@ Partial Friend Class GraphData_Form
                 Next
                 ' Order matters: Parameters(0) holds the Y parameter and Parameters(1) the Y2
                 ' parameter. The transient junction and pipe cases use the same order.
-                DataGraphSet.Parameters.Add(cmb_ProfileParameters.AFTListSelectedValue())
-                DataGraphSet.Parameters.Add(cmb_ProfileParametersY2.AFTListSelectedValue())
+                DataGraphSet.Parameters.Add(cmb_ProfileParameters.RENVEVIAListSelectedValue())
+                DataGraphSet.Parameters.Add(cmb_ProfileParametersY2.RENVEVIAListSelectedValue())
                 DataGraphSet.ShowMaxMin = cmb_ProfileMaxMin.SelectedIndex
                 If opt_ProfileAnimateNone.Checked = True Then
                     DataGraphSet.ShowAnimationUsing = 0
@@ -121,11 +121,11 @@ Partial Friend Class GraphData_Form
                 DataGraphSet.ShowSteadyState = chk_ProfileSteadyState.Checked
                 DataGraphSet.ShowDesignAlerts = chk_ProfileDesignAlerts.Checked
 
-                DataGraphSet.XUnits = cmb_ProfileXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_ProfileYUnits.AFTListSelectedNameText
+                DataGraphSet.XUnits = cmb_ProfileXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_ProfileYUnits.RENVEVIAListSelectedNameText
                 ' For profile graphs the Y2 units go in List3. The transient force, junction and
                 ' pipe cases put them in List2.
-                DataGraphSet.List3.Add(cmb_ProfileY2Units.AFTListSelectedValue)
+                DataGraphSet.List3.Add(cmb_ProfileY2Units.RENVEVIAListSelectedValue)
                 For Each item In tvw_ProfileParameters.GetGraphs(True)
                     DataGraphSet.Multiparams.Add(item)
                 Next
@@ -140,8 +140,8 @@ Partial Friend Class GraphData_Form
                 DataGraphSet.ShowEfficiencyCurve = Me.chk_SlurryShowPumpCurve.Checked
                 DataGraphSet.List1.Add(cmb_SlurryFlowParameter.SelectedItem.value)
                 DataGraphSet.Parameters.Add(cmb_SlurryPressureParameter.SelectedItem.value)
-                DataGraphSet.XUnits = cmb_SlurryXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_SlurryYUnits.AFTListSelectedNameText
+                DataGraphSet.XUnits = cmb_SlurryXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_SlurryYUnits.RENVEVIAListSelectedNameText
 
 
             Case formusageEnum.formusageGraphSolutions
@@ -154,8 +154,8 @@ Partial Friend Class GraphData_Form
                 For Each item As AFTListItem In chklst_SolutionsParameters.CheckedItems
                     DataGraphSet.Parameters.Add(item.Value)
                 Next
-                DataGraphSet.XUnits = cmb_SolutionsXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_SolutionsYUnits.AFTListSelectedNameText
+                DataGraphSet.XUnits = cmb_SolutionsXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_SolutionsYUnits.RENVEVIAListSelectedNameText
             Case formusageEnum.formusageGraphSystemCurve
                 DataGraphSet.GraphType = formusageEnum.formusageGraphSystemCurve
                 DataGraphSet.FlowType = cmb_SystemFlowType.SelectedIndex
@@ -166,8 +166,8 @@ Partial Friend Class GraphData_Form
                 DataGraphSet.List1.Add(cmb_SystemJunctions.SelectedItem.value)
                 DataGraphSet.AllowValveStateChanges = chk_SystemValveStateChanges.Checked
                 DataGraphSet.DataPointPerCurve = cmb_SystemDataPoints.SelectedIndex
-                DataGraphSet.XUnits = cmb_SystemXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_SystemYUnits.AFTListSelectedNameText
+                DataGraphSet.XUnits = cmb_SystemXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_SystemYUnits.RENVEVIAListSelectedNameText
 
             Case formusageEnum.formusagePumpSystemCurve
                 DataGraphSet.GraphType = formusageEnum.formusagePumpSystemCurve
@@ -204,8 +204,8 @@ Partial Friend Class GraphData_Form
                 DataGraphSet.ShowAllCompositeCombinations = chk_PvSShowCompositePumpCurves.Checked
                 DataGraphSet.ShowEfficiencyCurve = chk_PvSShowCompositeEfficiencyCurve.Checked
                 DataGraphSet.DataPointPerCurve = Me.cmb_PvSDataPoints.Text
-                DataGraphSet.XUnits = cmb_PvSXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_PvSYUnits.AFTListSelectedNameText
+                DataGraphSet.XUnits = cmb_PvSXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_PvSYUnits.RENVEVIAListSelectedNameText
                 ' MultiPumps is emptied only here. Other graph kinds leave whatever pump list was
                 ' saved before.
                 DataGraphset.MultiPumps.Clear
@@ -259,9 +259,9 @@ Partial Friend Class GraphData_Form
                 ' graph kind.
                 DataGraphSet.ShowDesignAlerts = chk_ForcesComponentsMomentum.Checked
                 DataGraphSet.ShowSteadyState = chk_ForcesComponentsFriction.Checked
-                DataGraphSet.XUnits = cmb_XUnits_Forces.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_YUnits_Forces.AFTListSelectedNameText
-                DataGraphSet.List2.Add(cmb_YUnits_ForcesY2.AFTListSelectedValue)
+                DataGraphSet.XUnits = cmb_XUnits_Forces.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_YUnits_Forces.RENVEVIAListSelectedNameText
+                DataGraphSet.List2.Add(cmb_YUnits_ForcesY2.RENVEVIAListSelectedValue)
 
             Case formusageEnum.formusageTransientWHJctData
                 DataGraphSet.GraphType = formusageEnum.formusageTransientWHJctData
@@ -281,12 +281,12 @@ Partial Friend Class GraphData_Form
                     DataGraphSet.FlowRateStart = Val(txt_TransientJunctionsStartTime.Text)
                     DataGraphSet.FlowRateEnd = Val(txt_TransientJunctionsStoptime.Text)
                 End If
-                DataGraphSet.Parameters.Add(cmb_TransientJunctionsParameter.AFTListSelectedValue)
-                DataGraphSet.Parameters.Add(cmb_TransientJunctionsParameterY2.AFTListSelectedValue)
+                DataGraphSet.Parameters.Add(cmb_TransientJunctionsParameter.RENVEVIAListSelectedValue)
+                DataGraphSet.Parameters.Add(cmb_TransientJunctionsParameterY2.RENVEVIAListSelectedValue)
                 DataGraphSet.ShowDesignAlerts = chk_TransientJunctionsDesignAlerts.Checked
-                DataGraphSet.XUnits = cmb_TransientJunctionsXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_TransientJunctionsYUnits.AFTListSelectedNameText
-                DataGraphSet.List2.Add(cmb_TransientJunctionsY2Units.AFTListSelectedValue)
+                DataGraphSet.XUnits = cmb_TransientJunctionsXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_TransientJunctionsYUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.List2.Add(cmb_TransientJunctionsY2Units.RENVEVIAListSelectedValue)
                 For Each item In tvw_TransientJunctionParameters.GetGraphs(True)
                     DataGraphSet.Multiparams.Add(item)
                 Next
@@ -321,13 +321,13 @@ Partial Friend Class GraphData_Form
                     DataGraphSet.FlowRateStart = Val(txt_TransientPipeStartTime.Text)
                     DataGraphSet.FlowRateEnd = Val(txt_TransientPipeStoptime.Text)
                 End If
-                DataGraphSet.Parameters.Add(cmb_TransientPipeParameters.AFTListSelectedValue)
-                DataGraphSet.Parameters.Add(cmb_TransientPipeParametersY2.AFTListSelectedValue)
+                DataGraphSet.Parameters.Add(cmb_TransientPipeParameters.RENVEVIAListSelectedValue)
+                DataGraphSet.Parameters.Add(cmb_TransientPipeParametersY2.RENVEVIAListSelectedValue)
 
                 DataGraphSet.ShowDesignAlerts = CHK_TransientPipeDesignAlerts.Checked
-                DataGraphSet.XUnits = cmb_TransientPipeXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_TransientPipeYUnits.AFTListSelectedNameText
-                DataGraphSet.List2.Add(cmb_TransientPipeYUnitsY2.AFTListSelectedValue)
+                DataGraphSet.XUnits = cmb_TransientPipeXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_TransientPipeYUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.List2.Add(cmb_TransientPipeYUnitsY2.RENVEVIAListSelectedValue)
                 For Each item In tvw_TransientPipeParameters.GetGraphs(True)
                     DataGraphSet.Multiparams.Add(item)
                 Next
@@ -336,7 +336,7 @@ Partial Friend Class GraphData_Form
                 DataGraphSet.GraphType = formusageEnum.formusageTransientXTSData
                 ' PathType here takes the selected list value, not the combo index as in the
                 ' gradeline and profile cases.
-                DataGraphSet.PathType = cmb_XTSTypes.AFTListSelectedValue
+                DataGraphSet.PathType = cmb_XTSTypes.RENVEVIAListSelectedValue
                 For Each item As AFTListItem In chklst_XTSObjects.CheckedItems
                     DataGraphSet.List1.Add(item.Value)
                 Next
@@ -352,9 +352,9 @@ Partial Friend Class GraphData_Form
                     DataGraphSet.FlowRateEnd = txt_XTSTimeRangeStop.Text
                 End If
                 DataGraphSet.ParameterFilter = cmb_XTSParameterFilter.SelectedIndex
-                DataGraphSet.Parameters.Add(cmb_XTSParameterY.AFTListSelectedValue)
-                DataGraphSet.XUnits = cmb_XTSXUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_XTSYUnits.AFTListSelectedNameText
+                DataGraphSet.Parameters.Add(cmb_XTSParameterY.RENVEVIAListSelectedValue)
+                DataGraphSet.XUnits = cmb_XTSXUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_XTSYUnits.RENVEVIAListSelectedNameText
                 For Each item In tvw_XTSParameters.GetGraphs(True)
                     DataGraphSet.Multiparams.Add(item)
                 Next
@@ -378,8 +378,8 @@ Partial Friend Class GraphData_Form
                         DataGraphSet.List1.Add(strPipeBranch)
                     End If
                 Next
-                DataGraphSet.XUnits = cmb_PFAPressureUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_PFAFlowUnits.AFTListSelectedNameText
+                DataGraphSet.XUnits = cmb_PFAPressureUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_PFAFlowUnits.RENVEVIAListSelectedNameText
 
             ' Shares the force list and the two force checkboxes with the transient force case,
             ' and the unit combos with the PFA case. Renaming or reusing those controls affects
@@ -391,8 +391,8 @@ Partial Friend Class GraphData_Form
                 Next
                 DataGraphSet.ShowDesignAlerts = chk_ForcesComponentsMomentum.Checked
                 DataGraphSet.ShowSteadyState = chk_ForcesComponentsFriction.Checked
-                DataGraphSet.XUnits = cmb_PFAPressureUnits.AFTListSelectedNameText
-                DataGraphSet.YUnits = cmb_PFAFlowUnits.AFTListSelectedNameText
+                DataGraphSet.XUnits = cmb_PFAPressureUnits.RENVEVIAListSelectedNameText
+                DataGraphSet.YUnits = cmb_PFAFlowUnits.RENVEVIAListSelectedNameText
 
         End Select
 

@@ -503,7 +503,7 @@ Partial Class GraphData_Form
             Exit Sub
         End If
 
-        Select Case Me.cmb_SlurryPressureParameter.AFTListSelectedNameText()
+        Select Case Me.cmb_SlurryPressureParameter.RENVEVIAListSelectedNameText()
             Case "Head Frictional"
                 Load_Length_Units(Me.cmb_SlurryYUnits)
                 ' The pump curve is offered only for total head or total pressure, and only when
@@ -563,7 +563,7 @@ Partial Class GraphData_Form
         ' loads time units, and the label marks that the axis uses their inverse.
         lbl_SlurryInverseTime.Visible = False
 
-        Select Case Me.cmb_SlurryFlowParameter.AFTListSelectedNameText()
+        Select Case Me.cmb_SlurryFlowParameter.RENVEVIAListSelectedNameText()
             Case "Mass Flowrate"
                 Load_MassFlowRate_Units(Me.cmb_SlurryXUnits)
             Case "Velocity"

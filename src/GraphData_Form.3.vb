@@ -429,14 +429,14 @@ Partial Friend Class GraphData_Form
         '
         'lbl_XTSParameters
         '
-        Me.lbl_XTSParameters.AFTCollapseControlLeft = Me.lbl_XTSParameterY2
-        Me.lbl_XTSParameters.AFTCollapseControlRight = Me.pnl_XTSParameterY2
-        Me.lbl_XTSParameters.AFTCollapseText = "Parameter:"
-        Me.lbl_XTSParameters.AFTCollapseTip = "Show Secondary Y-Axis Parameter"
-        Me.lbl_XTSParameters.AFTDisplayAllItems = False
-        Me.lbl_XTSParameters.AFTExpandText = "Primary Parameter:"
-        Me.lbl_XTSParameters.AFTExpandTip = "Hide Secondary Y-Axis Parameter"
-        Me.lbl_XTSParameters.AFTListControl = Nothing
+        Me.lbl_XTSParameters.RENVEVIACollapseControlLeft = Me.lbl_XTSParameterY2
+        Me.lbl_XTSParameters.RENVEVIACollapseControlRight = Me.pnl_XTSParameterY2
+        Me.lbl_XTSParameters.RENVEVIACollapseText = "Parameter:"
+        Me.lbl_XTSParameters.RENVEVIACollapseTip = "Show Secondary Y-Axis Parameter"
+        Me.lbl_XTSParameters.RENVEVIADisplayAllItems = False
+        Me.lbl_XTSParameters.RENVEVIAExpandText = "Primary Parameter:"
+        Me.lbl_XTSParameters.RENVEVIAExpandTip = "Hide Secondary Y-Axis Parameter"
+        Me.lbl_XTSParameters.RENVEVIAListControl = Nothing
         Me.lbl_XTSParameters.BackColor = System.Drawing.SystemColors.Control
         Me.lbl_XTSParameters.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lbl_XTSParameters.Location = New System.Drawing.Point(1, 200)
@@ -650,13 +650,13 @@ Partial Friend Class GraphData_Form
         '
         'tl_Slurry
         '
-        Me.tl_Slurry.AFTCellHeight = 20
-        Me.tl_Slurry.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_Slurry.AFTColorRight = System.Drawing.Color.White
-        Me.tl_Slurry.AFTControlborder = 1
-        Me.tl_Slurry.AFTControlPadding = 4
-        Me.tl_Slurry.AFTHeightAdjust = 1
-        Me.tl_Slurry.AFTPerformLayout = True
+        Me.tl_Slurry.RENVEVIACellHeight = 20
+        Me.tl_Slurry.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_Slurry.RENVEVIAColorRight = System.Drawing.Color.White
+        Me.tl_Slurry.RENVEVIAControlborder = 1
+        Me.tl_Slurry.RENVEVIAControlPadding = 4
+        Me.tl_Slurry.RENVEVIAHeightAdjust = 1
+        Me.tl_Slurry.RENVEVIAPerformLayout = True
         Me.tl_Slurry.BackColor = System.Drawing.Color.DarkGray
         Me.tl_Slurry.ColumnCount = 2
         Me.tl_Slurry.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 150.0!))

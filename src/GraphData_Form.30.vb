@@ -59,7 +59,7 @@ Partial Friend Class GraphData_Form
         frmF.StartPosition = FormStartPosition.Manual
         ' The pop-up is placed over whichever force list is on the selected tab, the Forces tab or
         ' the PFA tab.
-        Dim cx As AFTCheckedListBox
+        Dim cx As RENVEVIACheckedListBox
         If tab_Specs.SelectedTabPage Is tab_Forces Then
             cx = chklst_Forces
         Else
@@ -338,7 +338,7 @@ Partial Friend Class GraphData_Form
     Private Sub btn_PFAPipeStationSelectRemove_Click(sender As Object, e As EventArgs) Handles btn_PFAPipeStationSelectRemove.Click
         With lst_PFAPipeStationSelected
             If .SelectedIndex >= 0 Then
-                .AFTList.Remove(CType(.SelectedItem, AFTListItem))
+                .RENVEVIAList.Remove(CType(.SelectedItem, AFTListItem))
                 DirtyLegend = True
             End If
             ' Checked again after the removal, so the Remove button is turned off once nothing is
@@ -353,7 +353,7 @@ Partial Friend Class GraphData_Form
     End Sub
 
     Private Sub btn_PFAPipeStationSelectRemoveAll_Click(sender As Object, e As EventArgs) Handles btn_PFAPipeStationSelectRemoveAll.Click
-        lst_PFAPipeStationSelected.AFTList.Clear()
+        lst_PFAPipeStationSelected.RENVEVIAList.Clear()
         btn_PFAPipeStationSelectRemove.Enabled = False
         DirtySet = True
         ValidateMe()
@@ -632,7 +632,7 @@ Partial Friend Class GraphData_Form
                 End If
 
                 If lst_PvSSinglePumps.Visible Then
-                    Dim jct As Integer = lst_PvSSinglePumps.AFTListSelectedValue
+                    Dim jct As Integer = lst_PvSSinglePumps.RENVEVIAListSelectedValue
                     Dim myPump As JunctionCommon = JctObj(JctIndexFromTag(jct))
                     If myPump IsNot Nothing Then
                         ' AOR and POR start disabled. Each is enabled only when the pump's current

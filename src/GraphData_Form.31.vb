@@ -61,7 +61,7 @@ Partial Friend Class GraphData_Form
                 End If
             Next
             For Each pump In listpump
-                If chklst_PvSMultiplePumps.AFTListItemDataIsChecked(pump.Tag) Then
+                If chklst_PvSMultiplePumps.RENVEVIAListItemDataIsChecked(pump.Tag) Then
                 Else
                     ' This item is in the list but not checked
                     PumpsNotChecked = True
@@ -76,7 +76,7 @@ Partial Friend Class GraphData_Form
 
                 For Each pump In tvw_PVSMultiPump.GetPumps(GraphDataMultiPump_Form.GetPumpsEnum.All, False)
                     If pump.show Then
-                        chklst_PvSMultiplePumps.AFTListSetCheckedItem(pump.Tag)
+                        chklst_PvSMultiplePumps.RENVEVIAListSetCheckedItem(pump.Tag)
                     End If
                 Next
                 ' Replays the list's mouse-up handler so the rebuilt checks are acted on. That
@@ -92,18 +92,11 @@ Partial Friend Class GraphData_Form
             If StagePump > 0 Then
                 ' Skipping the set when the value already matches avoids re-selecting the same
                 ' item.
-                If StagePump <> lst_PvSSinglePumps.AFTListSelectedValue Then
-                    lst_PvSSinglePumps.AFTListSetSelectedItem(StagePump, True)
+                If StagePump <> lst_PvSSinglePumps.RENVEVIAListSelectedValue Then
+                    lst_PvSSinglePumps.RENVEVIAListSetSelectedItem(StagePump, True)
                 End If
             End If
         End If
-    End Sub
-
-    Private Sub txt_PvSFlowStart_TextChanged_1(sender As System.Object, e As System.EventArgs) Handles txt_PvSFlowStart.TextChanged
-
-    End Sub
-
-    Private Sub txt_PvSFlowEnd_TextChanged_1(sender As System.Object, e As System.EventArgs) Handles txt_PvSFlowEnd.TextChanged
     End Sub
 
     ''' <summary>
@@ -772,7 +765,7 @@ Partial Friend Class GraphData_Form
             Return New List(Of AFTGraphFunctions.AFTGraphData)
         End If
 
-        Dim returnvalue As List(Of AFTGraphFunctions.AFTGraphData) = AFTGraphFunctions.BuildAFTGraphDataFromInstruction(instruction)
+        Dim returnvalue As List(Of AFTGraphFunctions.AFTGraphData) = AFTGraphFunctions.BuildRENVEVIAGraphDataFromInstruction(instruction)
         ' The data series are reversed from the order BuildAFTGraphDataFromInstruction returns
         ' them.
         returnvalue.Reverse()

@@ -55,12 +55,12 @@ Partial Friend Class GraphData_Form
             ' A new dictionary is filled rather than values being set while iterating Keys. On
             ' .NET Framework, setting a value for an existing key during enumeration throws
             ' InvalidOperationException.
-            ScenarioTimeRange.Add(scen, GetTimeStepRangeForScenario(scen, cmb_TransientPipeXUnits.AFTListSelectedNameText(), False))
+            ScenarioTimeRange.Add(scen, GetTimeStepRangeForScenario(scen, cmb_TransientPipeXUnits.RENVEVIAListSelectedNameText(), False))
         Next
         GI_local.TimeStepRangeByScenario = ScenarioTimeRange
 
         'Parameters
-        tvw_TransientPipeParameters.AddParametersToGraphInstruction(GI_local, cmb_TransientPipeXUnits.AFTListSelectedNameText, 24)
+        tvw_TransientPipeParameters.AddParametersToGraphInstruction(GI_local, cmb_TransientPipeXUnits.RENVEVIAListSelectedNameText, 24)
 
         Return GI_local
 
@@ -95,12 +95,12 @@ Partial Friend Class GraphData_Form
         End If
         Dim ScenarioTimeRange = New Dictionary(Of Integer, AFTGraphFunctions.AFTGraphInstruction_Standard.TimeRangeInfo)
         For Each scen In GI_local.TimeStepRangeByScenario.Keys
-            ScenarioTimeRange.Add(scen, GetTimeStepRangeForScenario(scen, cmb_TransientJunctionsXUnits.AFTListSelectedNameText(), False))
+            ScenarioTimeRange.Add(scen, GetTimeStepRangeForScenario(scen, cmb_TransientJunctionsXUnits.RENVEVIAListSelectedNameText(), False))
         Next
         GI_local.TimeStepRangeByScenario = ScenarioTimeRange
 
         'Parameters
-        tvw_TransientJunctionParameters.AddParametersToGraphInstruction(GI_local, cmb_TransientJunctionsXUnits.AFTListSelectedNameText, 24)
+        tvw_TransientJunctionParameters.AddParametersToGraphInstruction(GI_local, cmb_TransientJunctionsXUnits.RENVEVIAListSelectedNameText, 24)
 
         Return GI_local
 
@@ -147,14 +147,14 @@ Partial Friend Class GraphData_Form
         End If
         Dim ScenarioTimeRange = New Dictionary(Of Integer, AFTGraphFunctions.AFTGraphInstruction_Standard.TimeRangeInfo)
         For Each scen In GI_local.TimeStepRangeByScenario.Keys
-            ScenarioTimeRange.Add(scen, GetTimeStepRangeForScenario(scen, cmb_XTSXUnits.AFTListSelectedNameText(), False))
+            ScenarioTimeRange.Add(scen, GetTimeStepRangeForScenario(scen, cmb_XTSXUnits.RENVEVIAListSelectedNameText(), False))
         Next
         GI_local.TimeStepRangeByScenario = ScenarioTimeRange
 
         'needed to update station grid to match displayed parameter
         cmb_XTSParameterY_SelectedIndexChanged(cmb_XTSParameterY, Nothing)
         'Parameters
-        tvw_XTSParameters.AddParametersToGraphInstruction(GI_local, cmb_XTSXUnits.AFTListSelectedNameText, 24)
+        tvw_XTSParameters.AddParametersToGraphInstruction(GI_local, cmb_XTSXUnits.RENVEVIAListSelectedNameText, 24)
 
         Return GI_local
 
@@ -345,12 +345,12 @@ Partial Friend Class GraphData_Form
         End If
         Dim ScenarioTimeRange = New Dictionary(Of Integer, AFTGraphFunctions.AFTGraphInstruction_Standard.TimeRangeInfo)
         For Each scen In GI_local.TimeStepRangeByScenario.Keys
-            ScenarioTimeRange.Add(scen, GetTimeStepRangeForScenario(scen, cmb_ProfileXUnits.AFTListSelectedNameText(), False))
+            ScenarioTimeRange.Add(scen, GetTimeStepRangeForScenario(scen, cmb_ProfileXUnits.RENVEVIAListSelectedNameText(), False))
         Next
         GI_local.TimeStepRangeByScenario = ScenarioTimeRange
 
         'Parameters
-        tvw_ProfileParameters.AddParametersToGraphInstruction(GI_local, cmb_ProfileXUnits.AFTListSelectedNameText, 0)
+        tvw_ProfileParameters.AddParametersToGraphInstruction(GI_local, cmb_ProfileXUnits.RENVEVIAListSelectedNameText, 0)
 
         'Animation
         If Opt_ProfileAnimateSolver.Checked Then
@@ -360,7 +360,7 @@ Partial Friend Class GraphData_Form
             GI_local.AnimateMode = AFTGraphFunctions.AFTGraphInstruction_Standard.AnimationMode.Output
         End If
 
-        GI_local.AnimationUnits = cmb_ProfileAnimationTimeUnits.AFTListSelectedNameText()
+        GI_local.AnimationUnits = cmb_ProfileAnimationTimeUnits.RENVEVIAListSelectedNameText()
 
         Return GI_local
 

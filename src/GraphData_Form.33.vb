@@ -3,7 +3,7 @@ Option Compare Text
 Partial Class GraphData_Form
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents AftTableLayout4 As AFTTableLayout
+    Friend WithEvents AftTableLayout4 As RENVEVIATableLayout
 
     ''' <summary>
     ''' The values run from None = 0 to Both = 3, in menu order.
@@ -82,11 +82,11 @@ Partial Class GraphData_Form
                 ' The first argument must go with the flow type: 4 for volumetric, 5 for mass.
                 ' Swapping the cases without swapping these numbers converts with the wrong unit
                 ' list.
-                Inst.FlowUnits = GetAFTInternalUnit(4, cmb_PvSXUnits.SelectedItem.ToString)
+                Inst.FlowUnits = GetRENVEVIAInternalUnit(4, cmb_PvSXUnits.SelectedItem.ToString)
 
             Case "Mass"
                 Inst.FlowType = FlowTypeEnum.TYPE_MASSFLOW
-                Inst.FlowUnits = GetAFTInternalUnit(5, cmb_PvSXUnits.SelectedItem.ToString)
+                Inst.FlowUnits = GetRENVEVIAInternalUnit(5, cmb_PvSXUnits.SelectedItem.ToString)
         End Select
 
         Select Case cmb_PvSPressureType.SelectedItem.ToString
@@ -94,17 +94,17 @@ Partial Class GraphData_Form
                 Inst.PressureType = PressureTypeEnum.TYPE_HGL
                 ' Head converts with 0 and pressure with 11. Keep each number with its
                 ' PressureType.
-                Inst.PressureUnits = GetAFTInternalUnit(0, cmb_PvSYUnits.SelectedItem.ToString)
+                Inst.PressureUnits = GetRENVEVIAInternalUnit(0, cmb_PvSYUnits.SelectedItem.ToString)
 
             Case "Pressure"
                 Inst.PressureType = PressureTypeEnum.TYPE_PRESSURE
-                Inst.PressureUnits = GetAFTInternalUnit(11, cmb_PvSYUnits.SelectedItem.ToString)
+                Inst.PressureUnits = GetRENVEVIAInternalUnit(11, cmb_PvSYUnits.SelectedItem.ToString)
         End Select
 
 
         'Check if multi pump is selected
         Dim tvw As GraphDataMultiPump_Form = tvw_PVSMultiPump
-        Dim listbox As AFTListBox = lst_PvSSinglePumps
+        Dim listbox As RENVEVIAListBox = lst_PvSSinglePumps
 
         Dim flaggedPumpTags As New List(Of Integer)
 
@@ -183,7 +183,7 @@ Partial Class GraphData_Form
         For Each ind As Integer In chklst_PvSControlValves.CheckedIndices
             ' Only checked indices are visited, so the stored value is always True. Unchecked
             ' valves get no entry at all.
-            Inst.IgnoreControlValveByTag.Add(chklst_PvSControlValves.AFTList(ind).Value, chklst_PvSControlValves.CheckedIndices.Contains(ind))
+            Inst.IgnoreControlValveByTag.Add(chklst_PvSControlValves.RENVEVIAList(ind).Value, chklst_PvSControlValves.CheckedIndices.Contains(ind))
         Next
 
         ' The tuple holds (user range chosen, start, end). Start and end are parsed even when the
@@ -235,7 +235,7 @@ Partial Class GraphData_Form
         Inst.PumpSysCurveType = AFTGraphFunctions.AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed
 
         ' The value is Nothing, so this instruction carries no per-curve display flags.
-        Inst.PumpCurveSetByTag.Add(lst_PvSSinglePumps.AFTListSelectedValue(), Nothing)
+        Inst.PumpCurveSetByTag.Add(lst_PvSSinglePumps.RENVEVIAListSelectedValue(), Nothing)
 
         'Retrieve the values for the curve generation from the GUI
         'Flow information
@@ -246,7 +246,7 @@ Partial Class GraphData_Form
             CommonNumbers.CSingle(Me.txt_PvSFlowEnd.Text)
             )
 
-        Inst.NumberOfPointsPerCurve = CInt(cmb_PvSDataPoints.AFTListSelectedNameText)
+        Inst.NumberOfPointsPerCurve = CInt(cmb_PvSDataPoints.RENVEVIAListSelectedNameText)
 
         ' Item order decides the flow type here: index 0 is volumetric and any other index is
         ' mass.
@@ -258,7 +258,7 @@ Partial Class GraphData_Form
 
         ' Units are taken as the selected display text, with no GetAFTInternalUnit conversion as
         ' in BuildPumpSystemInstruction.
-        Inst.FlowUnits = cmb_PvSXUnits.AFTListSelectedNameText
+        Inst.FlowUnits = cmb_PvSXUnits.RENVEVIAListSelectedNameText
 
         'Pressure Information
         If cmb_PvSPressureType.SelectedIndex = 0 Then
@@ -267,7 +267,7 @@ Partial Class GraphData_Form
             Inst.PressureType = PressureTypeEnum.TYPE_PRESSURE
         End If
 
-        Inst.PressureUnits = cmb_PvSYUnits.AFTListSelectedNameText
+        Inst.PressureUnits = cmb_PvSYUnits.RENVEVIAListSelectedNameText
 
 
         Return Inst
@@ -377,7 +377,7 @@ Partial Class GraphData_Form
             ' made from the new list. Category 12 is used here and 36 in the force branch, and the
             ' same index is used for PreferredUnits.
             Units_Mod.LoadUnitsInCombo(cmb_PFAPressureUnits, 12)
-            cmb_PFAPressureUnits.AFTListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(12), True)
+            cmb_PFAPressureUnits.RENVEVIAListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(12), True)
 
             ResizeMe()
         Else
@@ -396,7 +396,7 @@ Partial Class GraphData_Form
 
             lbl_PFAPressureUnits.Text = "Force Units:"
             Units_Mod.LoadUnitsInCombo(cmb_PFAPressureUnits, 36)
-            cmb_PFAPressureUnits.AFTListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(36), True)
+            cmb_PFAPressureUnits.RENVEVIAListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(36), True)
 
             ' This branch hides the flow units because force data has none.
             cmb_PFAFlowUnits.Enabled = False

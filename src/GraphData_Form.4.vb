@@ -19,17 +19,17 @@ Partial Class GraphData_Form
     Public WithEvents pnl_PvSPumpsDDLeft As Panel
     Public WithEvents lbl_PvSPumps As Label
     Public WithEvents lbl_PvSFlowRange As Label
-    Public WithEvents cmb_ProfileParameters As AFTComboBox
-    Public WithEvents chklst_ProfilePipes As AFTCheckedListBox
+    Public WithEvents cmb_ProfileParameters As RENVEVIAComboBox
+    Public WithEvents chklst_ProfilePipes As RENVEVIACheckedListBox
     ''' <summary>
     ''' Assigning a new control to a WithEvents field detaches its Handles-bound handlers from
     ''' the old control and attaches them to the new one.
     ''' </summary>
     Public WithEvents GRD_ProfilePipes As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents chklst_GradelinePipes As AFTCheckedListBox
+    Public WithEvents chklst_GradelinePipes As RENVEVIACheckedListBox
     Public WithEvents GRD_GradelinePipes As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents chklst_SolutionsParameters As AFTCheckedListBox
-    Public WithEvents chklst_SolutionsComponents As AFTCheckedListBox
+    Public WithEvents chklst_SolutionsParameters As RENVEVIACheckedListBox
+    Public WithEvents chklst_SolutionsComponents As RENVEVIACheckedListBox
     Public WithEvents grd_SolutionsComponents As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents chk_ProfileSteadyState As CheckBox
 End Class

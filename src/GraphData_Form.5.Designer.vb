@@ -592,13 +592,13 @@ Partial Class GraphData_Form
         '
         'tl_PVSTop
         '
-        tl_PVSTop.AFTCellHeight = 20
-        tl_PVSTop.AFTColorLeft = System.Drawing.SystemColors.Control
-        tl_PVSTop.AFTColorRight = System.Drawing.Color.White
-        tl_PVSTop.AFTControlborder = 1
-        tl_PVSTop.AFTControlPadding = 4
-        tl_PVSTop.AFTHeightAdjust = 0
-        tl_PVSTop.AFTPerformLayout = True
+        tl_PVSTop.RENVEVIACellHeight = 20
+        tl_PVSTop.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        tl_PVSTop.RENVEVIAColorRight = System.Drawing.Color.White
+        tl_PVSTop.RENVEVIAControlborder = 1
+        tl_PVSTop.RENVEVIAControlPadding = 4
+        tl_PVSTop.RENVEVIAHeightAdjust = 0
+        tl_PVSTop.RENVEVIAPerformLayout = True
         tl_PVSTop.BackColor = System.Drawing.Color.DarkGray
         tl_PVSTop.ColumnCount = 2
         tl_PVSTop.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 158.0!))
@@ -785,13 +785,13 @@ Partial Class GraphData_Form
         '
         'tl_System
         '
-        tl_System.AFTCellHeight = 20
-        tl_System.AFTColorLeft = System.Drawing.SystemColors.Control
-        tl_System.AFTColorRight = System.Drawing.Color.White
-        tl_System.AFTControlborder = 1
-        tl_System.AFTControlPadding = 4
-        tl_System.AFTHeightAdjust = 1
-        tl_System.AFTPerformLayout = True
+        tl_System.RENVEVIACellHeight = 20
+        tl_System.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        tl_System.RENVEVIAColorRight = System.Drawing.Color.White
+        tl_System.RENVEVIAControlborder = 1
+        tl_System.RENVEVIAControlPadding = 4
+        tl_System.RENVEVIAHeightAdjust = 1
+        tl_System.RENVEVIAPerformLayout = True
         tl_System.BackColor = System.Drawing.Color.DarkGray
         tl_System.ColumnCount = 2
         tl_System.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 160.0!))

@@ -4,7 +4,7 @@ Partial Friend Class GraphData_Form
     Inherits System.Windows.Forms.Form
 
     Public WithEvents chk_PVSPOR As System.Windows.Forms.CheckBox
-    Public WithEvents chklist_PFAForces As RENVEVIA.RENVEVIACheckedListBox
+    Public WithEvents chklist_PFAForces As RENVEVIACheckedListBox
     Public WithEvents pnl_PFAForces As Panel
     Public WithEvents btn_PFADetailsForces As Button
     Public WithEvents btn_PFAInvertForces As Button
@@ -12,7 +12,6 @@ Partial Friend Class GraphData_Form
     Public WithEvents btn_PFAAllForces As Button
     Public WithEvents btn_TransientPipeAdditionaIInfoMenu As Button
 
-  Friend Property GraphDataLoaded As Boolean
   Public Property FormUsageType As formusageEnum
     Get
       Return mFormUsageType

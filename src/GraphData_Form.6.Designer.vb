@@ -181,7 +181,7 @@ Partial Class GraphData_Form
         'pnl_TransientPipe
         '
         pnl_TransientPipe.AutoSize = True
-        pnl_TransientPipe.Controls.Add(AftTableLayout1)
+        pnl_TransientPipe.Controls.Add(RenveviaTableLayout1)
         pnl_TransientPipe.Controls.Add(tvw_TransientPipeParameters)
         pnl_TransientPipe.Controls.Add(tl_TransientPipe)
         pnl_TransientPipe.Dock = System.Windows.Forms.DockStyle.Top
@@ -193,37 +193,37 @@ Partial Class GraphData_Form
         '
         'AftTableLayout1
         '
-        AftTableLayout1.AFTCellHeight = 20
-        AftTableLayout1.AFTColorLeft = System.Drawing.SystemColors.Control
-        AftTableLayout1.AFTColorRight = System.Drawing.Color.White
-        AftTableLayout1.AFTControlborder = 1
-        AftTableLayout1.AFTControlPadding = 4
-        AftTableLayout1.AFTHeightAdjust = -1
-        AftTableLayout1.AFTPerformLayout = True
-        AftTableLayout1.BackColor = System.Drawing.Color.DarkGray
-        AftTableLayout1.ColumnCount = 2
-        AftTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))
-        AftTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 232.0!))
-        AftTableLayout1.Controls.Add(lbl_TransientPipeDesignAlerts, 0, 2)
-        AftTableLayout1.Controls.Add(CHK_TransientPipeDesignAlerts, 1, 2)
-        AftTableLayout1.Controls.Add(pnl_TransientPipeY2, 1, 1)
-        AftTableLayout1.Controls.Add(lbl_TransientPipeParameterY1, 0, 0)
-        AftTableLayout1.Controls.Add(pnl_TransientPipeY1, 1, 0)
-        AftTableLayout1.Controls.Add(lbl_TransientPipeParameterY2, 0, 1)
-        AftTableLayout1.Dock = System.Windows.Forms.DockStyle.Top
-        AftTableLayout1.Location = New System.Drawing.Point(3, 291)
-        AftTableLayout1.Name = "AftTableLayout1"
-        AftTableLayout1.RowCount = 3
-        AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 22.0!))
-        AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 22.0!))
-        AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 22.0!))
-        AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        AftTableLayout1.Size = New System.Drawing.Size(435, 66)
-        AftTableLayout1.TabIndex = 4
-        AftTableLayout1.Visible = False
+        RenveviaTableLayout1.RENVEVIACellHeight = 20
+        RenveviaTableLayout1.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        RenveviaTableLayout1.RENVEVIAColorRight = System.Drawing.Color.White
+        RenveviaTableLayout1.RENVEVIAControlborder = 1
+        RenveviaTableLayout1.RENVEVIAControlPadding = 4
+        RenveviaTableLayout1.RENVEVIAHeightAdjust = -1
+        RenveviaTableLayout1.RENVEVIAPerformLayout = True
+        RenveviaTableLayout1.BackColor = System.Drawing.Color.DarkGray
+        RenveviaTableLayout1.ColumnCount = 2
+        RenveviaTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))
+        RenveviaTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 232.0!))
+        RenveviaTableLayout1.Controls.Add(lbl_TransientPipeDesignAlerts, 0, 2)
+        RenveviaTableLayout1.Controls.Add(CHK_TransientPipeDesignAlerts, 1, 2)
+        RenveviaTableLayout1.Controls.Add(pnl_TransientPipeY2, 1, 1)
+        RenveviaTableLayout1.Controls.Add(lbl_TransientPipeParameterY1, 0, 0)
+        RenveviaTableLayout1.Controls.Add(pnl_TransientPipeY1, 1, 0)
+        RenveviaTableLayout1.Controls.Add(lbl_TransientPipeParameterY2, 0, 1)
+        RenveviaTableLayout1.Dock = System.Windows.Forms.DockStyle.Top
+        RenveviaTableLayout1.Location = New System.Drawing.Point(3, 291)
+        RenveviaTableLayout1.Name = "AftTableLayout1"
+        RenveviaTableLayout1.RowCount = 3
+        RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 22.0!))
+        RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 22.0!))
+        RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 22.0!))
+        RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        RenveviaTableLayout1.Size = New System.Drawing.Size(435, 66)
+        RenveviaTableLayout1.TabIndex = 4
+        RenveviaTableLayout1.Visible = False
         '
         'lbl_TransientPipeDesignAlerts
         '
@@ -308,14 +308,14 @@ Partial Class GraphData_Form
         '
         'lbl_TransientPipeParameterY1
         '
-        lbl_TransientPipeParameterY1.AFTCollapseControlLeft = lbl_TransientPipeParameterY2
-        lbl_TransientPipeParameterY1.AFTCollapseControlRight = pnl_TransientPipeY2
-        lbl_TransientPipeParameterY1.AFTCollapseText = "Parameter:"
-        lbl_TransientPipeParameterY1.AFTCollapseTip = "Show Secondary Y-Axis Parameter"
-        lbl_TransientPipeParameterY1.AFTDisplayAllItems = False
-        lbl_TransientPipeParameterY1.AFTExpandText = "Primary Parameter:"
-        lbl_TransientPipeParameterY1.AFTExpandTip = "Hide Secondary Y-Axis Parameter"
-        lbl_TransientPipeParameterY1.AFTListControl = Nothing
+        lbl_TransientPipeParameterY1.RENVEVIACollapseControlLeft = lbl_TransientPipeParameterY2
+        lbl_TransientPipeParameterY1.RENVEVIACollapseControlRight = pnl_TransientPipeY2
+        lbl_TransientPipeParameterY1.RENVEVIACollapseText = "Parameter:"
+        lbl_TransientPipeParameterY1.RENVEVIACollapseTip = "Show Secondary Y-Axis Parameter"
+        lbl_TransientPipeParameterY1.RENVEVIADisplayAllItems = False
+        lbl_TransientPipeParameterY1.RENVEVIAExpandText = "Primary Parameter:"
+        lbl_TransientPipeParameterY1.RENVEVIAExpandTip = "Hide Secondary Y-Axis Parameter"
+        lbl_TransientPipeParameterY1.RENVEVIAListControl = Nothing
         lbl_TransientPipeParameterY1.BackColor = System.Drawing.SystemColors.Control
         lbl_TransientPipeParameterY1.Cursor = System.Windows.Forms.Cursors.Default
         lbl_TransientPipeParameterY1.Dock = System.Windows.Forms.DockStyle.Fill
@@ -413,13 +413,13 @@ Partial Class GraphData_Form
         '
         'tl_TransientPipe
         '
-        tl_TransientPipe.AFTCellHeight = 20
-        tl_TransientPipe.AFTColorLeft = System.Drawing.SystemColors.Control
-        tl_TransientPipe.AFTColorRight = System.Drawing.Color.White
-        tl_TransientPipe.AFTControlborder = 1
-        tl_TransientPipe.AFTControlPadding = 4
-        tl_TransientPipe.AFTHeightAdjust = 1
-        tl_TransientPipe.AFTPerformLayout = True
+        tl_TransientPipe.RENVEVIACellHeight = 20
+        tl_TransientPipe.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        tl_TransientPipe.RENVEVIAColorRight = System.Drawing.Color.White
+        tl_TransientPipe.RENVEVIAControlborder = 1
+        tl_TransientPipe.RENVEVIAControlPadding = 4
+        tl_TransientPipe.RENVEVIAHeightAdjust = 1
+        tl_TransientPipe.RENVEVIAPerformLayout = True
         tl_TransientPipe.BackColor = System.Drawing.Color.DarkGray
         tl_TransientPipe.ColumnCount = 2
         tl_TransientPipe.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))

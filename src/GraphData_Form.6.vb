@@ -90,7 +90,7 @@ Partial Friend Class GraphData_Form
         Call ValidateMe()
     End Sub
 
-    Public Sub AddNode(ByVal node As System.Windows.Forms.TreeNode, ByVal list As AFTListBox)
+    Public Sub AddNode(ByVal node As System.Windows.Forms.TreeNode, ByVal list As RENVEVIAListBox)
         If (node Is Nothing) Then Exit Sub
 
         ' The tag must have at least eight characters. The index is read here, before the prefix
@@ -139,13 +139,13 @@ Partial Friend Class GraphData_Form
             ' A duplicate is detected by its display text, so adding the same pipe and section
             ' again only re-selects it. The legend is marked dirty only when a new entry is
             ' actually added.
-            list.AFTListAdd(listboxtext, sectionIndex)
+            list.RENVEVIAListAdd(listboxtext, sectionIndex)
             DirtyLegend = True
         End If
 
         ' The entry is selected whether it was new or already present, so the user always sees the
         ' station just chosen.
-        list.AFTListSetSelectedItem(listboxtext, True)
+        list.RENVEVIAListSetSelectedItem(listboxtext, True)
         DirtySet = True
     End Sub
 
@@ -159,7 +159,7 @@ Partial Friend Class GraphData_Form
     Private Sub BTN_ClearJunctions_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_TransientJunctionsClearJunctions.Click
         ' An empty list has nothing left to remove, so the Remove button is disabled along with
         ' the clear.
-        lst_TransientJunctions.AFTList.Clear()
+        lst_TransientJunctions.RENVEVIAList.Clear()
         btn_TransientJunctionsRemoveJunction.Enabled = False
         DirtySet = True
         Call ValidateMe()
@@ -168,7 +168,7 @@ Partial Friend Class GraphData_Form
     Private Sub BTN_ClearPipes_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_TransientPipeSelectClearPipes.Click
         ' An empty list has nothing left to remove, so the Remove button is disabled along with
         ' the clear.
-        lst_TransientPipeSections.AFTList.Clear()
+        lst_TransientPipeSections.RENVEVIAList.Clear()
         btn_TransientPipeSelectRemovePipe.Enabled = False
         DirtySet = True
         Call ValidateMe()
@@ -182,7 +182,7 @@ Partial Friend Class GraphData_Form
     ''' and 3 for junction lists. Index 4 opens the special selection form for junctions or pipes.
     ''' Lookups go by the object's Number, since UseIndex stays False.
     ''' </summary>
-    Private Sub SelectList(ByRef Index As Integer, ByRef List1 As AFTCheckedListBox, Optional ByRef IsJctListBox As Boolean = False)
+    Private Sub SelectList(ByRef Index As Integer, ByRef List1 As RENVEVIACheckedListBox, Optional ByRef IsJctListBox As Boolean = False)
         Dim UseIndex As Boolean
         UseIndex = False
         Select Case Index
@@ -211,9 +211,9 @@ Partial Friend Class GraphData_Form
                         For i = 0 To .LST_ShowJcts.Items.Count - 1
                             JctNodeNum = .LST_ShowJcts.Items(i).Value
                             If UseIndex = True Then
-                                NewIndex = List1.AFTListGetIndex(JctNodeNum)
+                                NewIndex = List1.RENVEVIAListGetIndex(JctNodeNum)
                             Else
-                                NewIndex = List1.AFTListGetIndex(JctObj(JctNodeNum).Number())
+                                NewIndex = List1.RENVEVIAListGetIndex(JctObj(JctNodeNum).Number())
                             End If
 
                             ' An object that has no entry in List1 is left unchanged, both when
@@ -239,9 +239,9 @@ Partial Friend Class GraphData_Form
                             For i = 0 To .LST_ShowJcts.Items.Count - 1
                                 JctNodeNum = .LST_ShowJcts.Items(i).Value
                                 If UseIndex = True Then
-                                    NewIndex = List1.AFTListGetIndex(JctNodeNum)
+                                    NewIndex = List1.RENVEVIAListGetIndex(JctNodeNum)
                                 Else
-                                    NewIndex = List1.AFTListGetIndex(JctObj(JctNodeNum).Number())
+                                    NewIndex = List1.RENVEVIAListGetIndex(JctObj(JctNodeNum).Number())
                                 End If
                                 If NewIndex >= 0 And NewIndex <= List1.Items.Count - 1 Then
                                     If .LST_ShowJcts.GetItemChecked(i) = True Then
@@ -262,9 +262,9 @@ Partial Friend Class GraphData_Form
                         For i = 0 To .LST_ShowPipes.Items.Count - 1
                             PipeNodeNum = .LST_ShowPipes.Items(i).Value
                             If UseIndex = True Then
-                                NewIndex = List1.AFTListGetIndex(PipeNodeNum)
+                                NewIndex = List1.RENVEVIAListGetIndex(PipeNodeNum)
                             Else
-                                NewIndex = List1.AFTListGetIndex(PipeObj(PipeNodeNum).Number())
+                                NewIndex = List1.RENVEVIAListGetIndex(PipeObj(PipeNodeNum).Number())
                             End If
                             If NewIndex >= 0 And NewIndex <= List1.Items.Count - 1 Then
                                 If List1.GetItemChecked(NewIndex) = True Then
@@ -283,9 +283,9 @@ Partial Friend Class GraphData_Form
                                 ' Set the pipes or junctions selected
                                 PipeNodeNum = .LST_ShowPipes.Items(i).Value
                                 If UseIndex = True Then
-                                    NewIndex = List1.AFTListGetIndex(PipeNodeNum)
+                                    NewIndex = List1.RENVEVIAListGetIndex(PipeNodeNum)
                                 Else
-                                    NewIndex = List1.AFTListGetIndex(PipeObj(PipeNodeNum).Number())
+                                    NewIndex = List1.RENVEVIAListGetIndex(PipeObj(PipeNodeNum).Number())
                                 End If
                                 If NewIndex >= 0 And NewIndex <= List1.Items.Count - 1 Then
                                     If .LST_ShowPipes.GetItemChecked(i) = True Then
@@ -342,7 +342,7 @@ Partial Friend Class GraphData_Form
             ' The selection is read again after the remove, and the Remove button is disabled only
             ' when nothing is left selected.
             If .SelectedIndex >= 0 Then
-                .AFTList.Remove(CType(.SelectedItem, AFTListItem))
+                .RENVEVIAList.Remove(CType(.SelectedItem, AFTListItem))
                 DirtyLegend = True
             End If
             If .SelectedIndex < 0 Then
@@ -358,7 +358,7 @@ Partial Friend Class GraphData_Form
             ' The selection is read again after the remove, and the Remove button is disabled only
             ' when nothing is left selected.
             If .SelectedIndex >= 0 Then
-                .AFTList.Remove(CType(.SelectedItem, AFTListItem))
+                .RENVEVIAList.Remove(CType(.SelectedItem, AFTListItem))
                 DirtyLegend = True
             End If
             If .SelectedIndex < 0 Then
@@ -481,9 +481,9 @@ Partial Friend Class GraphData_Form
             Case formusageEnum.formusageGraphProfile
                 ' Time units are stored before the graph is built, and stored again after the
                 ' animation mode is chosen.
-                GlobalDeclarations.FORMGraph.AnimtaionTimeUnits = cmb_ProfileAnimationTimeUnits.AFTListSelectedNameText
+                GlobalDeclarations.FORMGraph.AnimtaionTimeUnits = cmb_ProfileAnimationTimeUnits.RENVEVIAListSelectedNameText
             Case formusageEnum.formusageGraphGradeline
-                GlobalDeclarations.FORMGraph.AnimtaionTimeUnits = cmb_GradelineAnimationTimeUnits.AFTListSelectedNameText
+                GlobalDeclarations.FORMGraph.AnimtaionTimeUnits = cmb_GradelineAnimationTimeUnits.RENVEVIAListSelectedNameText
         End Select
 
         'The only use for these variable is as flags to indicate when objects have their properties
@@ -572,7 +572,7 @@ Partial Friend Class GraphData_Form
                     GlobalDeclarations.FORMGraph.AnimationMode = AnimationModeEnum.AnimationModeNotUsed
                     GlobalDeclarations.FORMGraph.AnimationType = paramValEnum.paramValTime
                 End If
-                GlobalDeclarations.FORMGraph.AnimtaionTimeUnits = cmb_ProfileAnimationTimeUnits.AFTListSelectedNameText
+                GlobalDeclarations.FORMGraph.AnimtaionTimeUnits = cmb_ProfileAnimationTimeUnits.RENVEVIAListSelectedNameText
             Case formusageEnum.formusageGraphGradeline
                 If ((FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH Or _
                     FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS) And _
@@ -589,7 +589,7 @@ Partial Friend Class GraphData_Form
                     GlobalDeclarations.FORMGraph.AnimationMode = AnimationModeEnum.AnimationModeNotUsed
                     GlobalDeclarations.FORMGraph.AnimationType = paramValEnum.paramValTime
                 End If
-                GlobalDeclarations.FORMGraph.AnimtaionTimeUnits = cmb_GradelineAnimationTimeUnits.AFTListSelectedNameText
+                GlobalDeclarations.FORMGraph.AnimtaionTimeUnits = cmb_GradelineAnimationTimeUnits.RENVEVIAListSelectedNameText
             Case Else
                 ' Every graph type other than profile and gradeline is built without animation and
                 ' with the Max type.

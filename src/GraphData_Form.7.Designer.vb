@@ -116,13 +116,13 @@ Partial Class GraphData_Form
         '
         'tl_TransientJunctions
         '
-        Me.tl_TransientJunctions.AFTCellHeight = 20
-        Me.tl_TransientJunctions.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_TransientJunctions.AFTColorRight = System.Drawing.Color.White
-        Me.tl_TransientJunctions.AFTControlborder = 1
-        Me.tl_TransientJunctions.AFTControlPadding = 4
-        Me.tl_TransientJunctions.AFTHeightAdjust = 1
-        Me.tl_TransientJunctions.AFTPerformLayout = True
+        Me.tl_TransientJunctions.RENVEVIACellHeight = 20
+        Me.tl_TransientJunctions.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_TransientJunctions.RENVEVIAColorRight = System.Drawing.Color.White
+        Me.tl_TransientJunctions.RENVEVIAControlborder = 1
+        Me.tl_TransientJunctions.RENVEVIAControlPadding = 4
+        Me.tl_TransientJunctions.RENVEVIAHeightAdjust = 1
+        Me.tl_TransientJunctions.RENVEVIAPerformLayout = True
         Me.tl_TransientJunctions.BackColor = System.Drawing.Color.DarkGray
         Me.tl_TransientJunctions.ColumnCount = 2
         Me.tl_TransientJunctions.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 137.0!))
@@ -192,14 +192,14 @@ Partial Class GraphData_Form
         '
         'lbl_TransientJunctionsParameterY1
         '
-        Me.lbl_TransientJunctionsParameterY1.AFTCollapseControlLeft = Me.lbl_TransientJunctionsParameterY2
-        Me.lbl_TransientJunctionsParameterY1.AFTCollapseControlRight = Me.pnl_TransientJctY2
-        Me.lbl_TransientJunctionsParameterY1.AFTCollapseText = "Parameter:"
-        Me.lbl_TransientJunctionsParameterY1.AFTCollapseTip = "Show Secondary Y-Axis Parameter"
-        Me.lbl_TransientJunctionsParameterY1.AFTDisplayAllItems = False
-        Me.lbl_TransientJunctionsParameterY1.AFTExpandText = "Primary Parameter:"
-        Me.lbl_TransientJunctionsParameterY1.AFTExpandTip = "Hide Secondary Y-Axis Parameter"
-        Me.lbl_TransientJunctionsParameterY1.AFTListControl = Nothing
+        Me.lbl_TransientJunctionsParameterY1.RENVEVIACollapseControlLeft = Me.lbl_TransientJunctionsParameterY2
+        Me.lbl_TransientJunctionsParameterY1.RENVEVIACollapseControlRight = Me.pnl_TransientJctY2
+        Me.lbl_TransientJunctionsParameterY1.RENVEVIACollapseText = "Parameter:"
+        Me.lbl_TransientJunctionsParameterY1.RENVEVIACollapseTip = "Show Secondary Y-Axis Parameter"
+        Me.lbl_TransientJunctionsParameterY1.RENVEVIADisplayAllItems = False
+        Me.lbl_TransientJunctionsParameterY1.RENVEVIAExpandText = "Primary Parameter:"
+        Me.lbl_TransientJunctionsParameterY1.RENVEVIAExpandTip = "Hide Secondary Y-Axis Parameter"
+        Me.lbl_TransientJunctionsParameterY1.RENVEVIAListControl = Nothing
         Me.lbl_TransientJunctionsParameterY1.BackColor = System.Drawing.SystemColors.Control
         Me.lbl_TransientJunctionsParameterY1.Cursor = System.Windows.Forms.Cursors.Default
         Me.lbl_TransientJunctionsParameterY1.Dock = System.Windows.Forms.DockStyle.Fill
@@ -303,13 +303,13 @@ Partial Class GraphData_Form
         '
         'tl_TransientJctTop
         '
-        Me.tl_TransientJctTop.AFTCellHeight = 20
-        Me.tl_TransientJctTop.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_TransientJctTop.AFTColorRight = System.Drawing.Color.White
-        Me.tl_TransientJctTop.AFTControlborder = 1
-        Me.tl_TransientJctTop.AFTControlPadding = 4
-        Me.tl_TransientJctTop.AFTHeightAdjust = 1
-        Me.tl_TransientJctTop.AFTPerformLayout = True
+        Me.tl_TransientJctTop.RENVEVIACellHeight = 20
+        Me.tl_TransientJctTop.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_TransientJctTop.RENVEVIAColorRight = System.Drawing.Color.White
+        Me.tl_TransientJctTop.RENVEVIAControlborder = 1
+        Me.tl_TransientJctTop.RENVEVIAControlPadding = 4
+        Me.tl_TransientJctTop.RENVEVIAHeightAdjust = 1
+        Me.tl_TransientJctTop.RENVEVIAPerformLayout = True
         Me.tl_TransientJctTop.BackColor = System.Drawing.Color.DarkGray
         Me.tl_TransientJctTop.ColumnCount = 2
         Me.tl_TransientJctTop.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))
@@ -816,13 +816,13 @@ Partial Class GraphData_Form
         '
         'tl_Profile
         '
-        Me.tl_Profile.AFTCellHeight = 20
-        Me.tl_Profile.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_Profile.AFTColorRight = System.Drawing.Color.White
-        Me.tl_Profile.AFTControlborder = 1
-        Me.tl_Profile.AFTControlPadding = 4
-        Me.tl_Profile.AFTHeightAdjust = 1
-        Me.tl_Profile.AFTPerformLayout = True
+        Me.tl_Profile.RENVEVIACellHeight = 20
+        Me.tl_Profile.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_Profile.RENVEVIAColorRight = System.Drawing.Color.White
+        Me.tl_Profile.RENVEVIAControlborder = 1
+        Me.tl_Profile.RENVEVIAControlPadding = 4
+        Me.tl_Profile.RENVEVIAHeightAdjust = 1
+        Me.tl_Profile.RENVEVIAPerformLayout = True
         Me.tl_Profile.BackColor = System.Drawing.Color.DarkGray
         Me.tl_Profile.ColumnCount = 2
         Me.tl_Profile.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 156.0!))

@@ -160,14 +160,14 @@ Partial Class GraphData_Form
         lbl_ProfileParameterY2.TabIndex = 13
         lbl_ProfileParameterY2.Text = "Secondary Parameter:"
         lbl_ProfileParameterY2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        lbl_ProfileParameter.AFTCollapseControlLeft = lbl_ProfileParameterY2
-        lbl_ProfileParameter.AFTCollapseControlRight = pnl_ProfileParameterY2
-        lbl_ProfileParameter.AFTCollapseText = "Parameter:"
-        lbl_ProfileParameter.AFTCollapseTip = "Show Secondary Y-Axis Parameter"
-        lbl_ProfileParameter.AFTDisplayAllItems = False
-        lbl_ProfileParameter.AFTExpandText = "Primary Parameter:"
-        lbl_ProfileParameter.AFTExpandTip = "Hide Secondary Y-Axis Parameter"
-        lbl_ProfileParameter.AFTListControl = Nothing
+        lbl_ProfileParameter.RENVEVIACollapseControlLeft = lbl_ProfileParameterY2
+        lbl_ProfileParameter.RENVEVIACollapseControlRight = pnl_ProfileParameterY2
+        lbl_ProfileParameter.RENVEVIACollapseText = "Parameter:"
+        lbl_ProfileParameter.RENVEVIACollapseTip = "Show Secondary Y-Axis Parameter"
+        lbl_ProfileParameter.RENVEVIADisplayAllItems = False
+        lbl_ProfileParameter.RENVEVIAExpandText = "Primary Parameter:"
+        lbl_ProfileParameter.RENVEVIAExpandTip = "Hide Secondary Y-Axis Parameter"
+        lbl_ProfileParameter.RENVEVIAListControl = Nothing
         lbl_ProfileParameter.BackColor = System.Drawing.SystemColors.Control
         lbl_ProfileParameter.Dock = System.Windows.Forms.DockStyle.Fill
         lbl_ProfileParameter.Location = New System.Drawing.Point(1, 268)
@@ -601,13 +601,13 @@ Partial Class GraphData_Form
         Me.pnl_Gradeline.TabIndex = 0
         'tl_Gradeline
         '
-        tl_Gradeline.AFTCellHeight = 20
-        tl_Gradeline.AFTColorLeft = System.Drawing.SystemColors.Control
-        tl_Gradeline.AFTColorRight = System.Drawing.Color.White
-        tl_Gradeline.AFTControlborder = 1
-        tl_Gradeline.AFTControlPadding = 4
-        tl_Gradeline.AFTHeightAdjust = 1
-        tl_Gradeline.AFTPerformLayout = True
+        tl_Gradeline.RENVEVIACellHeight = 20
+        tl_Gradeline.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        tl_Gradeline.RENVEVIAColorRight = System.Drawing.Color.White
+        tl_Gradeline.RENVEVIAControlborder = 1
+        tl_Gradeline.RENVEVIAControlPadding = 4
+        tl_Gradeline.RENVEVIAHeightAdjust = 1
+        tl_Gradeline.RENVEVIAPerformLayout = True
         tl_Gradeline.BackColor = System.Drawing.Color.DarkGray
         tl_Gradeline.ColumnCount = 2
         tl_Gradeline.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 152.0!))

@@ -6,11 +6,6 @@ Partial Friend Class GraphData_Form
 	Inherits System.Windows.Forms.Form
 	
 	''' <summary>
-	''' Set whenever a watched list selection changes.
-	''' </summary>
-	Private Property DirtySet As Boolean
-
-	''' <summary>
 	''' Maps a pipe result parameter to a graph category. It is Shared and uses no form state. VB
 	''' Select Case never falls through, so every Case with no body, and any parameter not listed,
 	''' returns the GraphProfileVelocity default. For example, OUT_PIPE_Q_ACC gives
@@ -306,7 +301,7 @@ Partial Friend Class GraphData_Form
     ''' that differ from an anchor item. Changed is only ever set to True, never reset. Callers
     ''' start it at False and may pass the same flag through several checks.
     ''' </summary>
-    Private Sub ChkParamConsistency(ByRef Changed As Boolean, ByRef List1 As AFTListBox)
+    Private Sub ChkParamConsistency(ByRef Changed As Boolean, ByRef List1 As RENVEVIAListBox)
         ' This checks to see if the selected parameters are consistent aross
         '   across all the different components.
 
@@ -382,7 +377,7 @@ Partial Friend Class GraphData_Form
     ''' Checked-list form of the same rule: checked parameters are held to one unit type by
     ''' unchecking those that differ from an anchor. Changed is only ever set to True here too.
     ''' </summary>
-    Private Sub ChkParamConsistency(ByRef Changed As Boolean, ByRef List1 As AFTCheckedListBox)
+    Private Sub ChkParamConsistency(ByRef Changed As Boolean, ByRef List1 As RENVEVIACheckedListBox)
         ' This checks to see if the selected parameters are consistent aross
         '   across all the different components.
 

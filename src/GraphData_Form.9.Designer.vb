@@ -794,12 +794,12 @@ Partial Class GraphData_Form
         '
         'tvw_XTSParameters
         '
-        Me.tvw_XTSParameters.RENVEVIADefaultParameter = 0
-        Me.tvw_XTSParameters.RENVEVIANeedsChecks = False
-        Me.tvw_XTSParameters.RENVEVIAShowDesignAlerts = True
-        Me.tvw_XTSParameters.RENVEVIAShowMaximum = False
-        Me.tvw_XTSParameters.RENVEVIAShowMinimum = False
-        Me.tvw_XTSParameters.RENVEVIAShowSteadyState = False
+        Me.tvw_XTSParameters.AFTDefaultParameter = 0
+        Me.tvw_XTSParameters.AFTNeedsChecks = False
+        Me.tvw_XTSParameters.AFTShowDesignAlerts = True
+        Me.tvw_XTSParameters.AFTShowMaximum = False
+        Me.tvw_XTSParameters.AFTShowMinimum = False
+        Me.tvw_XTSParameters.AFTShowSteadyState = False
         Me.tvw_XTSParameters.BackColor = System.Drawing.Color.DarkGray
         Me.tvw_XTSParameters.Dock = System.Windows.Forms.DockStyle.Top
         Me.tvw_XTSParameters.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.6!)

@@ -16,7 +16,7 @@ Partial Friend Class GraphData_Form
     Friend WithEvents pnl_PvSPumpsDDRight As Panel
     Friend WithEvents pnl_PVSPumpsListCommands As Panel
     Friend WithEvents cmb_PvSGenerationMethod As ComboBox
-    Friend WithEvents btn_Apply As RENVEVIAButtonSplit
+    Friend WithEvents btn_Apply As AFTButtonSplit
     Friend WithEvents lbl_ProfileParameter As RENVEVIATableLayoutLabelWithButton
     Friend WithEvents lbl_ProfilePipes As Label
     Friend WithEvents lbl_ProfilePathType As Label
@@ -51,24 +51,24 @@ Partial Friend Class GraphData_Form
     Friend WithEvents ErrorProvider1 As ErrorProvider
     Friend WithEvents pnl_PvSControlValvesDDLeft As Panel
 
-    Friend WithEvents btn_ProfileScenario As RENVEVIAButtonSplit
+    Friend WithEvents btn_ProfileScenario As AFTButtonSplit
     Friend WithEvents pnl_TransientPipeScenarios As Panel
     Friend WithEvents pnl_TransientPipeScenario As Panel
     Friend WithEvents lbl_TransientPipeScenarios As Label
     Friend WithEvents lbl_ProfileScenario As Label
     Friend WithEvents pnl_TransientJunctionsScenarios As Panel
-    Friend WithEvents btn_TransientJunctionsScenario As RENVEVIAButtonSplit
+    Friend WithEvents btn_TransientJunctionsScenario As AFTButtonSplit
     Friend WithEvents pnl_TransientJctScenario As Panel
     Friend WithEvents lbl_TransientJunctionsScenario As Label
     Friend WithEvents pnl_ForcesScenarios As Panel
-    Friend WithEvents btn_ForcesScenario As RENVEVIAButtonSplit
+    Friend WithEvents btn_ForcesScenario As AFTButtonSplit
     Friend WithEvents pnl_ForcesScenario As Panel
     Friend WithEvents lbl_ForcesScenario As Label
     Friend WithEvents pnl_ProfileScenarios As Panel
     Friend WithEvents pnl_ProfileScenario As Panel
     Friend WithEvents lbl_SlurryError As Label
     Friend WithEvents tl_SlurryRange As TableLayoutPanel
-    Friend WithEvents btn_TransientPipeScenarios As RENVEVIAButtonSplit
+    Friend WithEvents btn_TransientPipeScenarios As AFTButtonSplit
     ''' <summary>
     ''' mSelectScenario and mCurrentScenarioOnly belong to this strip.
     ''' </summary>
@@ -76,7 +76,7 @@ Partial Friend Class GraphData_Form
     Friend WithEvents mSelectScenario As ToolStripMenuItem
     Friend WithEvents mCurrentScenarioOnly As ToolStripMenuItem
     Friend WithEvents pnl_XTSScenarios As Panel
-    Friend WithEvents btn_XTSScenario As RENVEVIAButtonSplit
+    Friend WithEvents btn_XTSScenario As AFTButtonSplit
     Friend WithEvents pnl_XTSScenario As Panel
     Friend WithEvents lbl_XTSScenario As Label
     Friend WithEvents pnl_PFASelectedForces As Panel
@@ -98,10 +98,6 @@ Partial Friend Class GraphData_Form
     ''' </summary>
     Private Const SERIES As Integer = 0
     Private Const PARALLEL As Integer = 1
-    ''' <summary>
-    ''' Auto-implemented and starts False, so a check made before loading sets it reads False.
-    ''' </summary>
-    Private Property GraphDataLoaded As Boolean
     ''' <summary>
     ''' As with any enum field, this starts at the formusageEnum member whose value is 0 until it is
     ''' assigned.
@@ -164,7 +160,6 @@ Partial Friend Class GraphData_Form
     Private NumSystemJcts As Integer
     'Graph Options (end)
 
-    Private Property DataGraphSet As Graph_Cls
     ''' <summary>
     ''' The four Y1 fields mirror the four Y2 fields, one set per axis, so a change to one axis
     ''' usually needs the matching change on the other. The description strings start as Nothing,
@@ -272,7 +267,6 @@ Partial Friend Class GraphData_Form
     ''' </summary>
     Public Property AutoRun As Boolean
 
-    Private Property LoadingTab As Boolean
     ''' <summary>
     ''' Starts False.
     ''' </summary>
@@ -287,12 +281,9 @@ Partial Friend Class GraphData_Form
 
     ' the graph parameters string, as of version 49, would look like this
     ' Tme Flow Head=23,0|Time=False;30,0|110,72;33,0|249,87;4,0|265,81;36,0|17,67,
-    Private Property GraphParametersString As String
 
 #End Region
 
-    Private lasttip As String
-    Private currentToolTipText As String
     ''' <summary>
     ''' Typed as the base Form, so only Form members are reachable without a cast.
     ''' </summary>

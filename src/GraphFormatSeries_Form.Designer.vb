@@ -37,13 +37,13 @@ Partial Class GraphFormatSeries_Form
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.GraphFmtUC1 = New GraphFormat_UC
-        Me.pnlSep = New RENVEVIAPanel
+        Me.pnlSep = New AFTPanel
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.cmbShapeStyle = New RENVEVIAComboBox
         Me.chkShowMarker = New System.Windows.Forms.CheckBox
         Me.lblMarker = New System.Windows.Forms.Label
         Me.lblLineThick = New System.Windows.Forms.Label
-        Me.tbLineThick = New RENVEVIATrackBar
+        Me.tbLineThick = New AFTTrackBar
         Me.Label6 = New System.Windows.Forms.Label
         Me.cmbLineStyle = New RENVEVIAComboBox
         Me.Label5 = New System.Windows.Forms.Label
@@ -310,7 +310,7 @@ Partial Class GraphFormatSeries_Form
         Me.tbLineThick.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.tbLineThick.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.tbLineThick.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.tbLineThick.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.tbLineThick.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         Me.tbLineThick.ColorThumbInner = System.Drawing.SystemColors.ControlLight
         Me.tbLineThick.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.tbLineThick.ColorThumbPen = System.Drawing.SystemColors.ControlDarkDark
@@ -397,7 +397,7 @@ Partial Class GraphFormatSeries_Form
         'btnOK
         '
         Me.btnOK.BackColor = System.Drawing.SystemColors.Control
-        Me.btnOK.Image = Global.CodeBase.My.Resources.Resources.renvevia16_check
+        Me.btnOK.Image = Global.CodeBase.My.Resources.Resources.aft16_check
         Me.btnOK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnOK.Location = New System.Drawing.Point(289, 37)
         Me.btnOK.Name = "btnOK"
@@ -409,7 +409,7 @@ Partial Class GraphFormatSeries_Form
         'BtnCancel
         '
         Me.BtnCancel.BackColor = System.Drawing.SystemColors.Control
-        Me.BtnCancel.Image = Global.CodeBase.My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BtnCancel.Image = Global.CodeBase.My.Resources.Resources.aft16_db_cancel_2
         Me.BtnCancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BtnCancel.Location = New System.Drawing.Point(352, 37)
         Me.BtnCancel.Name = "BtnCancel"
@@ -449,7 +449,7 @@ Partial Class GraphFormatSeries_Form
     Friend WithEvents BtnCancel As System.Windows.Forms.Button
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents GraphFmtUC1 As GraphFormat_UC
-    Friend WithEvents pnlSep As RENVEVIAPanel
+    Friend WithEvents pnlSep As AFTPanel
     Friend WithEvents pnlPalette As System.Windows.Forms.Panel
     Friend WithEvents btnOKPalette As System.Windows.Forms.Button
     Friend WithEvents btnCancelPalette As System.Windows.Forms.Button
@@ -463,7 +463,7 @@ Partial Class GraphFormatSeries_Form
     Friend WithEvents lblSeries As System.Windows.Forms.Label
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents cmbLineStyle As RENVEVIAComboBox
-    Friend WithEvents tbLineThick As RENVEVIATrackBar
+    Friend WithEvents tbLineThick As AFTTrackBar
     Friend WithEvents lblLineThick As System.Windows.Forms.Label
     Friend WithEvents chkShowMarker As System.Windows.Forms.CheckBox
     Friend WithEvents cmbShapeStyle As RENVEVIAComboBox

@@ -15,7 +15,7 @@ Partial Class GraphFormat_Form
         Me.BTN_UserDefaults = New System.Windows.Forms.Button()
         Me.TAB_Specs = New DevExpress.XtraTab.XtraTabControl()
         Me.TAB_Font = New DevExpress.XtraTab.XtraTabPage()
-        Me.AftTableLayout1 = New CodeBase.AFTTableLayout()
+        Me.AftTableLayout1 = New CodeBase.RENVEVIATableLayout()
         Me.Panel20 = New System.Windows.Forms.Panel()
         Me.Panel10 = New System.Windows.Forms.Panel()
         Me.Label24 = New System.Windows.Forms.Label()
@@ -208,13 +208,13 @@ Partial Class GraphFormat_Form
         '
         'AftTableLayout1
         '
-        Me.AftTableLayout1.AFTCellHeight = 20
-        Me.AftTableLayout1.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.AftTableLayout1.AFTColorRight = System.Drawing.Color.White
-        Me.AftTableLayout1.AFTControlborder = 1
-        Me.AftTableLayout1.AFTControlPadding = 4
-        Me.AftTableLayout1.AFTHeightAdjust = 1
-        Me.AftTableLayout1.AFTPerformLayout = True
+        Me.AftTableLayout1.RENVEVIACellHeight = 20
+        Me.AftTableLayout1.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
+        Me.AftTableLayout1.RENVEVIAColorRight = System.Drawing.Color.White
+        Me.AftTableLayout1.RENVEVIAControlborder = 1
+        Me.AftTableLayout1.RENVEVIAControlPadding = 4
+        Me.AftTableLayout1.RENVEVIAHeightAdjust = 1
+        Me.AftTableLayout1.RENVEVIAPerformLayout = True
         Me.AftTableLayout1.BackColor = System.Drawing.Color.DarkGray
         Me.AftTableLayout1.ColumnCount = 2
         Me.AftTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 104.0!))

@@ -36,7 +36,7 @@ Partial Friend Class GraphList_Form
             newname = GetGraphName(oldname, oldname, "Rename Folder", True)
 
             If newname = "" Or
-            ToUpperRENVEVIA(newname.Trim) = ToUpperRENVEVIA(ggroup.Name.Trim) Then
+            ToUpperAFT(newname.Trim) = ToUpperAFT(ggroup.Name.Trim) Then
                 Exit Sub
             End If
 
@@ -59,7 +59,7 @@ Partial Friend Class GraphList_Form
             Dim newname As String = GetGraphName(graph.Name, graph.Name, "Rename Graph", True)
 
             If newname = "" Or
-            ToUpperRENVEVIA(newname.Trim) = ToUpperRENVEVIA(graph.Name.Trim) Then
+            ToUpperAFT(newname.Trim) = ToUpperAFT(graph.Name.Trim) Then
                 Exit Sub
             End If
 
@@ -151,7 +151,7 @@ Partial Friend Class GraphList_Form
         Dim newname As String = GetGraphName("", "New Folder", "New Folder", True)
 
         If newname = "" Or
-        ToUpperRENVEVIA(newname.Trim) = ToUpperRENVEVIA(graph.Name.Trim) Then
+        ToUpperAFT(newname.Trim) = ToUpperAFT(graph.Name.Trim) Then
             Exit Sub
         End If
         graph.Group = newname
@@ -333,7 +333,7 @@ Partial Friend Class GraphList_Form
 
             ' A cancelled prompt, or a name equal to the source's name ignoring case, adds
             ' nothing.
-            If String.IsNullOrEmpty(newname) Or ToUpperRENVEVIA(newname.Trim) = ToUpperRENVEVIA(graph.Name.Trim) Then
+            If String.IsNullOrEmpty(newname) Or ToUpperAFT(newname.Trim) = ToUpperAFT(graph.Name.Trim) Then
                 Exit Sub
             End If
             graph.Name = newname
@@ -526,7 +526,7 @@ Partial Friend Class GraphList_Form
         ' prints them all together.
         If lst_Current.SelectedNode.Level = 1 Then
             GraphProcessStart(True)
-            Dim AFTD = New RENVEVIADiagram
+            Dim AFTD = New AFTDiagram
             Dim CF = New Cancel_Form
             Dim leftMargin As Integer = 10
             Dim topMargin As Integer = 10
@@ -538,14 +538,14 @@ Partial Friend Class GraphList_Form
             Application.DoEvents()
 
             Dim bm As Bitmap = FORMGraph.GraphGetImage(Drawing.Imaging.ImageFormat.Png)
-            AFTD.RENVEVIACustomPrintObjects.Add(bm)
+            AFTD.AFTCustomPrintObjects.Add(bm)
             AFTD.Margin = New System.Windows.Forms.Padding(10)
-            AFTD.RENVEVIAPageConfiguration = PrintPageConfigs(4).Clone
-            AFTD.RENVEVIACustomPagePrinting = True
+            AFTD.AFTPageConfiguration = PrintPageConfigs(4).Clone
+            AFTD.AFTCustomPagePrinting = True
 
             ' The page configuration is written back to the shared slot, so the next print starts
             ' from it.
-            PrintPageConfigs(4) = AFTD.RENVEVIAPageConfiguration.Clone()
+            PrintPageConfigs(4) = AFTD.AFTPageConfiguration.Clone()
             AFTD.Print()
 
             FormGraphTabber.TabbedView1.Controller.Close(FORMGraph.docTabMain)
@@ -565,7 +565,7 @@ Partial Friend Class GraphList_Form
 
 
             Try
-                Dim AFTD = New RENVEVIADiagram
+                Dim AFTD = New AFTDiagram
                 Dim CF = New Cancel_Form
                 Dim leftMargin As Integer = 10
                 Dim topMargin As Integer = 10
@@ -592,15 +592,15 @@ Partial Friend Class GraphList_Form
                     ' Each graph is captured as a PNG bitmap after it is built, and becomes one
                     ' custom print object.
                     Dim bm As Bitmap = FORMGraph.GraphGetImage(Drawing.Imaging.ImageFormat.Png)
-                    AFTD.RENVEVIACustomPrintObjects.Add(bm)
+                    AFTD.AFTCustomPrintObjects.Add(bm)
                     tempindex += 1
                     CF.Visible = False
                 Next
                 AFTD.Margin = New System.Windows.Forms.Padding(10)
-                AFTD.RENVEVIAPageConfiguration = PrintPageConfigs(4).Clone
-                AFTD.RENVEVIACustomPagePrinting = True
+                AFTD.AFTPageConfiguration = PrintPageConfigs(4).Clone
+                AFTD.AFTCustomPagePrinting = True
                 CF.Close()
-                PrintPageConfigs(4) = AFTD.RENVEVIAPageConfiguration.Clone
+                PrintPageConfigs(4) = AFTD.AFTPageConfiguration.Clone
                 AFTD.Print()
             Catch ex As Exception
 

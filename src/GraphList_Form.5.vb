@@ -354,7 +354,7 @@ Partial Class GraphList_Form
         Else
             ' Each call replaces FormCancel, and GraphProcessEnd closes only the form last stored,
             ' so Start and End should be paired one to one.
-            FormCancel = New CodeBase.CommonFormComponents.Cancel_Form
+            FormCancel = New CodeBase.Cancel_Form
 
             FormCancel.Show()
             FormCancel.ShowGenericMessage(AFTAppName, "Please wait...", False)

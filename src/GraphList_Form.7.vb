@@ -171,8 +171,8 @@ Partial Friend Class GraphList_Form
                 If CType(e.Item, AFTBarButtonItem).UserData = 100000 = True Then
                     DataGraphSet.GraphType = GraphData_Form.formusageEnum.formusageTransientXTSData
                     DataGraphSet.Parameters.Add(CType(e.Item, AFTBarItem).ImageIndex)
-                    FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Pipes", True)
-                    DataGraphSet.PathType = FORMGraphData.cmb_XTSTypes.AFTListSelectedValue
+                    FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Pipes", True)
+                    DataGraphSet.PathType = FORMGraphData.cmb_XTSTypes.RENVEVIAListSelectedValue
 
                     Dim mp As New GraphMultiParms
                     strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupPIPE_TRANS_INFO, ComponentData.PipeTransOutputParams(CType(e.Item, AFTBarItem).ImageIndex).OutputCtrlName, "", "", "", "", "", "")
@@ -207,30 +207,30 @@ Partial Friend Class GraphList_Form
                             ' The app number picks which display text to select, and it must match
                             ' an entry that LoadTransientTypes placed in the list.
                             If GetAppNumber("") = 1 Then
-                                FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Pumps", True)
+                                FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Pumps", True)
                             Else
-                                FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Compressors/Fans", True)
+                                FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Compressors/Fans", True)
                             End If
                         Case GlobalDeclarations.JunctionTypeEnum.VALVE, GlobalDeclarations.JunctionTypeEnum.CONTROL_VALVE, GlobalDeclarations.JunctionTypeEnum.CHECK_VALVE, GlobalDeclarations.JunctionTypeEnum.RELIEF_VALVE, GlobalDeclarations.JunctionTypeEnum.AIR_VALVE, GlobalDeclarations.JunctionTypeEnum.THREE_WAY_VALVE
                             ParamGroup = ComponentData.GetOutputParamGroupFromGroupNumber(ComponentData.OutputParamGroupEnum.paramGroupValveTransient)
-                            FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Valves", True)
+                            FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Valves", True)
                         Case GlobalDeclarations.JunctionTypeEnum.HEAT_EXCH
                             ParamGroup = ComponentData.GetOutputParamGroupFromGroupNumber(ComponentData.OutputParamGroupEnum.paramGroupHexTransient)
-                            FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Heat Exchangers", True)
+                            FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Heat Exchangers", True)
                         Case GlobalDeclarations.JunctionTypeEnum.TANK
                             ParamGroup = ComponentData.GetOutputParamGroupFromGroupNumber(ComponentData.OutputParamGroupEnum.paramGroupTankTransient)
                             If GetAppNumber("") = 1 Then
-                                FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Reservoir", True)
+                                FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Reservoir", True)
                             Else
-                                FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Tanks", True)
+                                FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Tanks", True)
                             End If
                         Case Else
                             ParamGroup = ComponentData.GetOutputParamGroupFromGroupNumber(ComponentData.OutputParamGroupEnum.paramGroupJctTransient)
-                            FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Junctions (General)", True)
+                            FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Junctions (General)", True)
                     End Select
                     ' Read after the Select Case, so PathType follows whichever type entry was
                     ' just selected.
-                    DataGraphSet.PathType = FORMGraphData.cmb_XTSTypes.AFTListSelectedValue
+                    DataGraphSet.PathType = FORMGraphData.cmb_XTSTypes.RENVEVIAListSelectedValue
                     strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupJCT_TRANS_INFO, ParamGroup(CType(e.Item, AFTBarButtonItem).ImageIndex).OutputCtrlName, "", "", "", "", "", "")
                     mp.Y1 = CType(e.Item, AFTBarItem).ImageIndex
                     mp.Y1DesignAlerts = False
@@ -242,7 +242,7 @@ Partial Friend Class GraphList_Form
                     ' list.
                     If ParamGroup(CType(e.Item, AFTBarItem).ImageIndex).UsesUnits = True Then
                         mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ParamGroup(CType(e.Item, AFTBarItem).ImageIndex).UnitType)
-                        FORMGraphData.cmb_XTSYUnits.AFTListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(ParamGroup(CType(e.Item, AFTBarItem).ImageIndex).UnitType), True)
+                        FORMGraphData.cmb_XTSYUnits.RENVEVIAListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(ParamGroup(CType(e.Item, AFTBarItem).ImageIndex).UnitType), True)
                     End If
                     DataGraphSet.Multiparams.Add(mp)
                     DataGraphSet.XUnits = ComponentData.ParameterData.PreferredUnits(24)

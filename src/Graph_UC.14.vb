@@ -442,7 +442,7 @@ Partial Friend Class Graph_UC
         ' The unit buttons are built only once. The count guard stops items and click handlers
         ' from being added again on later popups.
         If tb_gr_timeUnits.Links.Count = 0 Then
-            For Each Unit As RENVEVIAListItem In FORMGraphData.cmb_ProfileAnimationTimeUnits.Items
+            For Each Unit As AFTListItem In FORMGraphData.cmb_ProfileAnimationTimeUnits.Items
                 Dim tb As New BarButtonItem
                 tb.Caption = Unit.Name
                 tb.ButtonStyle = BarButtonStyle.Check

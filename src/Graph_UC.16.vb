@@ -72,8 +72,6 @@ Partial Class Graph_UC
         Friend Property Frequency() As Double
     End Class
 
-    Friend Property GraphExists As Boolean
-    Friend Property SeriesScenarioIDX As Dictionary(Of Integer, Integer)
     ''' <summary>
     ''' For every open chart, adds or strips the folder part of each mapped scenario's path in
     ''' series legends. This control's SeriesScenarioIDX and checkbox state are applied to all

@@ -2,29 +2,29 @@ Partial Class Graph_UC
     Inherits System.Windows.Forms.UserControl
 
 
-    Friend WithEvents tb_gr_RemoveFromPFATable As RENVEVIABarButtonItem
-    Friend WithEvents cmData As RENVEVIABarSubItem
-    Friend WithEvents tb_gr_FindMaximum As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_FindMinimum As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_CopyPoint As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_CopySeries As RENVEVIABarButtonItem
-    Friend WithEvents cmTimeLabel As RENVEVIABarSubItem
-    Friend WithEvents cmPFA As RENVEVIABarSubItem
-    Friend WithEvents cmJunction As RENVEVIABarSubItem
-    Friend WithEvents tb_gr_RemoveJunctionLabel As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_timeUnits As RENVEVIABarSubItem
-    Friend WithEvents tb_gr_Series As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_FormatDetail As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_showhide As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_AddNewTab As RENVEVIABarButtonItem
-    Friend WithEvents tbtest As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_ShowHeader As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_TimeReset As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_GenerationDetails As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_ExportExcel As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_timeFontSize As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_TimeDecimals As RENVEVIABarButtonItem
-    Friend WithEvents tb_gr_TimeDecimalPlaces As RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_RemoveFromPFATable As AFTBarButtonItem
+    Friend WithEvents cmData As AFTBarSubItem
+    Friend WithEvents tb_gr_FindMaximum As AFTBarButtonItem
+    Friend WithEvents tb_gr_FindMinimum As AFTBarButtonItem
+    Friend WithEvents tb_gr_CopyPoint As AFTBarButtonItem
+    Friend WithEvents tb_gr_CopySeries As AFTBarButtonItem
+    Friend WithEvents cmTimeLabel As AFTBarSubItem
+    Friend WithEvents cmPFA As AFTBarSubItem
+    Friend WithEvents cmJunction As AFTBarSubItem
+    Friend WithEvents tb_gr_RemoveJunctionLabel As AFTBarButtonItem
+    Friend WithEvents tb_gr_timeUnits As AFTBarSubItem
+    Friend WithEvents tb_gr_Series As AFTBarButtonItem
+    Friend WithEvents tb_gr_FormatDetail As AFTBarButtonItem
+    Friend WithEvents tb_gr_showhide As AFTBarButtonItem
+    Friend WithEvents tb_gr_AddNewTab As AFTBarButtonItem
+    Friend WithEvents tbtest As AFTBarButtonItem
+    Friend WithEvents tb_gr_ShowHeader As AFTBarButtonItem
+    Friend WithEvents tb_gr_TimeReset As AFTBarButtonItem
+    Friend WithEvents tb_gr_GenerationDetails As AFTBarButtonItem
+    Friend WithEvents tb_gr_ExportExcel As AFTBarButtonItem
+    Friend WithEvents tb_gr_timeFontSize As AFTBarButtonItem
+    Friend WithEvents tb_gr_TimeDecimals As AFTBarButtonItem
+    Friend WithEvents tb_gr_TimeDecimalPlaces As AFTBarButtonItem
     Friend WithEvents cmCopyDatasi As DevExpress.XtraBars.PopupMenu
     Friend WithEvents cmGraphsi As DevExpress.XtraBars.PopupMenu
     Friend WithEvents cmGraphObjectsi As DevExpress.XtraBars.PopupMenu

@@ -1,5 +1,5 @@
 Imports DevExpress.XtraCharts
-Imports GlobalDeclarations
+Imports CodeBase.GlobalDeclarations
 Imports DevExpress.Utils
 
 Partial Class Graph_UC

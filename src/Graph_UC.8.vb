@@ -245,7 +245,7 @@ Partial Friend Class Graph_UC
             ' freq. Later scenarios replace them only when they have more steps.
             Dim timesteps As Integer = Integer.MinValue
             Dim freq As Single
-            For Each scen In CType(AnimationGraph.GraphInstruction, RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_Standard).TimeStepRangeByScenario.Keys
+            For Each scen In CType(AnimationGraph.GraphInstruction, AFTGraphFunctions.AFTGraphInstruction_Standard).TimeStepRangeByScenario.Keys
                 If scen = ComponentData.ScenarioMgr.CurrentNumber Then
                     TransOutFile.OpenFile(False, scen, False, False)
                     If timesteps < TransOutFile.GetNumberOfTimeSteps Then
@@ -328,7 +328,7 @@ Partial Friend Class Graph_UC
     End Sub
     Friend Sub SLD_AnimateSpeed_Change(eventSender As System.Object, eventArgs As System.EventArgs) Handles sld_AnimateSpeed.ValueChanged
         If EXE_Mode Then On Error Resume Next
-        Dim sld = CType(eventSender, RENVEVIATrackBar)
+        Dim sld = CType(eventSender, AFTTrackBar)
         Select Case sld.Value
             Case 0
                 DelaySpeed = 3.0
@@ -436,7 +436,7 @@ Partial Friend Class Graph_UC
             ' In Initialize mode no entry is added and the Select below has no Initialize case, so
             ' nothing is built or plotted.
             If Not AnimationMode = AnimationModeEnum.AnimationModeInitialize Then
-                AnimationGraph.SeriesByTimestep.Add(CurrentStep, New List(Of RENVEVIAGraphFunctions.RENVEVIASeries))
+                AnimationGraph.SeriesByTimestep.Add(CurrentStep, New List(Of AFTGraphFunctions.AFTSeries))
             End If
         Else
             AnimationGraph.Plot(Me, CurrentStep, True)
@@ -487,10 +487,10 @@ Partial Friend Class Graph_UC
                     ' handled next.
                     If intTimeStep >= 0 And intTimeStep <= Numsteps Then
                         If Me.PlotType = CodeBase.GlobalEnumerations.PlotTypeEnum.Profile Then
-                            AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(RENVEVIAGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
+                            AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(AFTGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
                         End If
                     ElseIf intTimeStep = -999 Then ' case of averaging and we are after the start time
-                        AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(RENVEVIAGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
+                        AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(AFTGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
                     End If
                     If Me.docGraphTiler.ControllerGraphAnimationMode = AnimationModeEnum.AnimationModePause Then
                         ShowDataPointData(True)
@@ -500,7 +500,7 @@ Partial Friend Class Graph_UC
                     If CurrentStep >= 0 And CurrentStep <= ComponentData.TransientControl.TotalTimeSteps Then
                         TransOutFile.OpenFile(False, -1, False, False)
                         If Me.PlotType = CodeBase.GlobalEnumerations.PlotTypeEnum.Profile Then
-                            AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(RENVEVIAGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
+                            AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(AFTGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
                         End If
                         If Me.AnimationType = paramValEnum.paramValAnimateOutfile Then TransOutFile.CloseFile(False) ' do this to get the profile
                         If Me.RecordAnimation Then Me.WriteMovie()

@@ -68,20 +68,20 @@ Partial Class Graph_UC
         Me.txtGr = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.pnlFont = New System.Windows.Forms.Panel()
-        Me.tbL = New RENVEVIATrackBar()
+        Me.tbL = New AFTTrackBar()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.lblFont = New System.Windows.Forms.Label()
         Me.pnlLegend = New System.Windows.Forms.Panel()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
-        Me.caBR = New RENVEVIAContentAlign()
-        Me.caMC = New RENVEVIAContentAlign()
-        Me.caBL = New RENVEVIAContentAlign()
-        Me.caTR = New RENVEVIAContentAlign()
-        Me.caMR = New RENVEVIAContentAlign()
-        Me.caML = New RENVEVIAContentAlign()
-        Me.caTL = New RENVEVIAContentAlign()
-        Me.caTC = New RENVEVIAContentAlign()
-        Me.caBC = New RENVEVIAContentAlign()
+        Me.caBR = New AFTContentAlign()
+        Me.caMC = New AFTContentAlign()
+        Me.caBL = New AFTContentAlign()
+        Me.caTR = New AFTContentAlign()
+        Me.caMR = New AFTContentAlign()
+        Me.caML = New AFTContentAlign()
+        Me.caTL = New AFTContentAlign()
+        Me.caTC = New AFTContentAlign()
+        Me.caBC = New AFTContentAlign()
         Me.pnlGraph = New System.Windows.Forms.Panel()
         Me.pnlLegendPop = New System.Windows.Forms.Panel()
         Me.chkShowScenarioPath = New System.Windows.Forms.CheckBox()
@@ -102,7 +102,7 @@ Partial Class Graph_UC
         Me.pnlTimeOptions = New System.Windows.Forms.Panel()
         Me.pnlFontSizeTime = New System.Windows.Forms.Panel()
         Me.pnlFontTime = New System.Windows.Forms.Panel()
-        Me.tblTime = New RENVEVIATrackBar()
+        Me.tblTime = New AFTTrackBar()
         Me.lblFontTime = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.btnResetDefaultTime = New System.Windows.Forms.Button()
@@ -112,15 +112,15 @@ Partial Class Graph_UC
         Me.btnResetDefaultsText = New System.Windows.Forms.Button()
         Me.pnlFontSizeTextScale = New System.Windows.Forms.Panel()
         Me.pnlTimeDecimals = New System.Windows.Forms.Panel()
-        Me.tbTimeDecimals = New RENVEVIATrackBar()
+        Me.tbTimeDecimals = New AFTTrackBar()
         Me.lblTimeDecimals = New System.Windows.Forms.Label()
         Me.pnlMultiGraph = New System.Windows.Forms.Panel()
         Me.FRM_Animation = New System.Windows.Forms.FlowLayoutPanel()
         Me.pnl_Step = New System.Windows.Forms.Panel()
-        Me.sld_AnimateTime = New RENVEVIATrackBar()
+        Me.sld_AnimateTime = New AFTTrackBar()
         Me.pnl_TimeSpeed = New System.Windows.Forms.Panel()
         Me.pnl_Speed = New System.Windows.Forms.Panel()
-        Me.sld_AnimateSpeed = New RENVEVIATrackBar()
+        Me.sld_AnimateSpeed = New AFTTrackBar()
         Me.LBL_Slower = New System.Windows.Forms.Label()
         Me.LBL_Faster = New System.Windows.Forms.Label()
         Me.pnl_Time = New System.Windows.Forms.Panel()
@@ -129,77 +129,77 @@ Partial Class Graph_UC
         Me.pnlTime = New System.Windows.Forms.Panel()
         Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.tsb_Graph_Results = New DevExpress.XtraBars.Bar()
-        Me.tb_GR_SelectGraphData = New RENVEVIABarButtonItem()
-        Me.tb_GR_Copy = New RENVEVIABarButtonItem()
-        Me.tb_GR_CopyData = New RENVEVIABarButtonItem()
-        Me.cmCopyData = New RENVEVIABarSubItem()
-        Me.tb_gr_CopyDataMenu = New RENVEVIABarButtonItem()
-        Me.tb_gr_CopyDataandHeaders = New RENVEVIABarButtonItem()
-        Me.tb_gr_ShowData = New RENVEVIABarButtonItem()
-        Me.tb_Gr_Label = New RENVEVIABarButtonItem()
-        Me.tb_gr_ShowPointMarkers = New RENVEVIABarButtonItem()
-        Me.tb_GR_Legend = New RENVEVIABarButtonItem()
-        Me.tb_gr_LegendShowCheckMarks = New RENVEVIABarButtonItem()
-        Me.tb_gr_CrossHair = New RENVEVIABarButtonItem()
-        Me.tb_gr_ShowRangeFinder = New RENVEVIABarButtonItem()
-        Me.tb_Gr_ShowJctOverlay = New RENVEVIABarButtonItem()
-        Me.tb_gr_Zoom100 = New RENVEVIABarButtonItem()
-        Me.cmFormat = New RENVEVIABarSubItem()
-        Me.tb_gr_FormatQuick = New RENVEVIABarButtonItem()
-        Me.tb_Gr_FmtTitle = New RENVEVIABarButtonItem()
-        Me.tb_Gr_FmtAxisX = New RENVEVIABarButtonItem()
-        Me.tb_gr_FmtAxisY = New RENVEVIABarButtonItem()
-        Me.tb_gr_FmtAxisY2 = New RENVEVIABarButtonItem()
-        Me.tb_gr_FmtLegend = New RENVEVIABarButtonItem()
-        Me.tb_gr_FmtPlotLines = New RENVEVIABarButtonItem()
-        Me.tb_gr_BackColor = New RENVEVIABarButtonItem()
-        Me.tb_gr_FontGet = New RENVEVIABarButtonItem()
-        Me.tb_ResetLast = New RENVEVIABarButtonItem()
-        Me.tb_ResetDefault = New RENVEVIABarButtonItem()
-        Me.tb_gr_TimeShow = New RENVEVIABarButtonItem()
-        Me.tb_gr_SaveAs = New RENVEVIABarButtonItem()
-        Me.tb_gr_Save = New RENVEVIABarButtonItem()
-        Me.tb_gr_SaveOverwrite = New RENVEVIABarButtonItem()
-        Me.tb_gr_GraphGuide = New RENVEVIABarButtonItem()
+        Me.tb_GR_SelectGraphData = New AFTBarButtonItem()
+        Me.tb_GR_Copy = New AFTBarButtonItem()
+        Me.tb_GR_CopyData = New AFTBarButtonItem()
+        Me.cmCopyData = New AFTBarSubItem()
+        Me.tb_gr_CopyDataMenu = New AFTBarButtonItem()
+        Me.tb_gr_CopyDataandHeaders = New AFTBarButtonItem()
+        Me.tb_gr_ShowData = New AFTBarButtonItem()
+        Me.tb_Gr_Label = New AFTBarButtonItem()
+        Me.tb_gr_ShowPointMarkers = New AFTBarButtonItem()
+        Me.tb_GR_Legend = New AFTBarButtonItem()
+        Me.tb_gr_LegendShowCheckMarks = New AFTBarButtonItem()
+        Me.tb_gr_CrossHair = New AFTBarButtonItem()
+        Me.tb_gr_ShowRangeFinder = New AFTBarButtonItem()
+        Me.tb_Gr_ShowJctOverlay = New AFTBarButtonItem()
+        Me.tb_gr_Zoom100 = New AFTBarButtonItem()
+        Me.cmFormat = New AFTBarSubItem()
+        Me.tb_gr_FormatQuick = New AFTBarButtonItem()
+        Me.tb_Gr_FmtTitle = New AFTBarButtonItem()
+        Me.tb_Gr_FmtAxisX = New AFTBarButtonItem()
+        Me.tb_gr_FmtAxisY = New AFTBarButtonItem()
+        Me.tb_gr_FmtAxisY2 = New AFTBarButtonItem()
+        Me.tb_gr_FmtLegend = New AFTBarButtonItem()
+        Me.tb_gr_FmtPlotLines = New AFTBarButtonItem()
+        Me.tb_gr_BackColor = New AFTBarButtonItem()
+        Me.tb_gr_FontGet = New AFTBarButtonItem()
+        Me.tb_ResetLast = New AFTBarButtonItem()
+        Me.tb_ResetDefault = New AFTBarButtonItem()
+        Me.tb_gr_TimeShow = New AFTBarButtonItem()
+        Me.tb_gr_SaveAs = New AFTBarButtonItem()
+        Me.tb_gr_Save = New AFTBarButtonItem()
+        Me.tb_gr_SaveOverwrite = New AFTBarButtonItem()
+        Me.tb_gr_GraphGuide = New AFTBarButtonItem()
         Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
-        Me.cmGraph = New RENVEVIABarSubItem()
-        Me.tb_gr_ManageJunctionLabels = New RENVEVIABarButtonItem()
-        Me.cmGraphObject = New RENVEVIABarSubItem()
-        Me.tb_gr_Text = New RENVEVIABarButtonItem()
-        Me.tb_gr_Font = New RENVEVIABarButtonItem()
-        Me.tb_gr_Scale = New RENVEVIABarButtonItem()
-        Me.tb_gr_LegendAlign = New RENVEVIABarButtonItem()
-        Me.tb_gr_LegendDirection = New RENVEVIABarButtonItem()
-        Me.cmAnnot = New RENVEVIABarSubItem()
-        Me.tb_gr_DeleteAnnot = New RENVEVIABarButtonItem()
-        Me.tb_gr_CreateAnnotationforPoint = New RENVEVIABarButtonItem()
-        Me.tb_gr_AddToPFATable = New RENVEVIABarButtonItem()
-        Me.tb_gr_RemoveFromPFATable = New RENVEVIABarButtonItem()
-        Me.cmData = New RENVEVIABarSubItem()
-        Me.tb_gr_FindMaximum = New RENVEVIABarButtonItem()
-        Me.tb_gr_FindMinimum = New RENVEVIABarButtonItem()
-        Me.tb_gr_CopyPoint = New RENVEVIABarButtonItem()
-        Me.tb_gr_CopySeries = New RENVEVIABarButtonItem()
-        Me.cmTimeLabel = New RENVEVIABarSubItem()
-        Me.cmPFA = New RENVEVIABarSubItem()
-        Me.cmJunction = New RENVEVIABarSubItem()
-        Me.tb_gr_RemoveJunctionLabel = New RENVEVIABarButtonItem()
-        Me.tb_gr_timeUnits = New RENVEVIABarSubItem()
-        Me.tb_gr_Series = New RENVEVIABarButtonItem()
-        Me.tb_gr_FormatDetail = New RENVEVIABarButtonItem()
-        Me.tb_gr_showhide = New RENVEVIABarButtonItem()
-        Me.tb_gr_AddNewTab = New RENVEVIABarButtonItem()
-        Me.tbtest = New RENVEVIABarButtonItem()
-        Me.tb_gr_ShowHeader = New RENVEVIABarButtonItem()
-        Me.tb_gr_TimeReset = New RENVEVIABarButtonItem()
-        Me.tb_gr_GenerationDetails = New RENVEVIABarButtonItem()
-        Me.tb_gr_ExportExcel = New RENVEVIABarButtonItem()
-        Me.tb_gr_timeFontSize = New RENVEVIABarButtonItem()
-        Me.tb_gr_TimeDecimals = New RENVEVIABarButtonItem()
-        Me.tb_gr_TimeDecimalPlaces = New RENVEVIABarButtonItem()
+        Me.cmGraph = New AFTBarSubItem()
+        Me.tb_gr_ManageJunctionLabels = New AFTBarButtonItem()
+        Me.cmGraphObject = New AFTBarSubItem()
+        Me.tb_gr_Text = New AFTBarButtonItem()
+        Me.tb_gr_Font = New AFTBarButtonItem()
+        Me.tb_gr_Scale = New AFTBarButtonItem()
+        Me.tb_gr_LegendAlign = New AFTBarButtonItem()
+        Me.tb_gr_LegendDirection = New AFTBarButtonItem()
+        Me.cmAnnot = New AFTBarSubItem()
+        Me.tb_gr_DeleteAnnot = New AFTBarButtonItem()
+        Me.tb_gr_CreateAnnotationforPoint = New AFTBarButtonItem()
+        Me.tb_gr_AddToPFATable = New AFTBarButtonItem()
+        Me.tb_gr_RemoveFromPFATable = New AFTBarButtonItem()
+        Me.cmData = New AFTBarSubItem()
+        Me.tb_gr_FindMaximum = New AFTBarButtonItem()
+        Me.tb_gr_FindMinimum = New AFTBarButtonItem()
+        Me.tb_gr_CopyPoint = New AFTBarButtonItem()
+        Me.tb_gr_CopySeries = New AFTBarButtonItem()
+        Me.cmTimeLabel = New AFTBarSubItem()
+        Me.cmPFA = New AFTBarSubItem()
+        Me.cmJunction = New AFTBarSubItem()
+        Me.tb_gr_RemoveJunctionLabel = New AFTBarButtonItem()
+        Me.tb_gr_timeUnits = New AFTBarSubItem()
+        Me.tb_gr_Series = New AFTBarButtonItem()
+        Me.tb_gr_FormatDetail = New AFTBarButtonItem()
+        Me.tb_gr_showhide = New AFTBarButtonItem()
+        Me.tb_gr_AddNewTab = New AFTBarButtonItem()
+        Me.tbtest = New AFTBarButtonItem()
+        Me.tb_gr_ShowHeader = New AFTBarButtonItem()
+        Me.tb_gr_TimeReset = New AFTBarButtonItem()
+        Me.tb_gr_GenerationDetails = New AFTBarButtonItem()
+        Me.tb_gr_ExportExcel = New AFTBarButtonItem()
+        Me.tb_gr_timeFontSize = New AFTBarButtonItem()
+        Me.tb_gr_TimeDecimals = New AFTBarButtonItem()
+        Me.tb_gr_TimeDecimalPlaces = New AFTBarButtonItem()
         Me.ToolTipController1 = New DevExpress.Utils.ToolTipController(Me.components)
         Me.cmCopyDatasi = New DevExpress.XtraBars.PopupMenu(Me.components)
         Me.cmGraphsi = New DevExpress.XtraBars.PopupMenu(Me.components)
@@ -384,7 +384,7 @@ Partial Class Graph_UC
         '
         Me.btnError.BackColor = System.Drawing.Color.White
         Me.btnError.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnError.Image = My.Resources.Resources.renvevia16_warning_yellowTriangle
+        Me.btnError.Image = My.Resources.Resources.aft16_warning_yellowTriangle
         Me.btnError.Location = New System.Drawing.Point(608, 65)
         Me.btnError.Name = "btnError"
         Me.btnError.Size = New System.Drawing.Size(28, 25)
@@ -767,7 +767,7 @@ Partial Class Graph_UC
         Me.tbL.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.tbL.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.tbL.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.tbL.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.tbL.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         Me.tbL.ColorThumbInner = System.Drawing.SystemColors.ControlLight
         Me.tbL.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.tbL.ColorThumbPen = System.Drawing.SystemColors.ControlDarkDark
@@ -842,7 +842,7 @@ Partial Class Graph_UC
         '
         'caBR
         '
-        Me.caBR.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.One
+        Me.caBR.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.One
         Me.caBR.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caBR.ButtonColor = System.Drawing.Color.Empty
         Me.caBR.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -856,7 +856,7 @@ Partial Class Graph_UC
         '
         'caMC
         '
-        Me.caMC.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.ContentAlignment
+        Me.caMC.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.ContentAlignment
         Me.caMC.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caMC.ButtonColor = System.Drawing.SystemColors.Control
         Me.caMC.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -870,7 +870,7 @@ Partial Class Graph_UC
         '
         'caBL
         '
-        Me.caBL.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.One
+        Me.caBL.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.One
         Me.caBL.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caBL.ButtonColor = System.Drawing.Color.Empty
         Me.caBL.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -884,7 +884,7 @@ Partial Class Graph_UC
         '
         'caTR
         '
-        Me.caTR.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.One
+        Me.caTR.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.One
         Me.caTR.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caTR.ButtonColor = System.Drawing.Color.Empty
         Me.caTR.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -898,7 +898,7 @@ Partial Class Graph_UC
         '
         'caMR
         '
-        Me.caMR.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.VerticalAlignment
+        Me.caMR.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.VerticalAlignment
         Me.caMR.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caMR.ButtonColor = System.Drawing.Color.Empty
         Me.caMR.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -912,7 +912,7 @@ Partial Class Graph_UC
         '
         'caML
         '
-        Me.caML.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.VerticalAlignment
+        Me.caML.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.VerticalAlignment
         Me.caML.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caML.ButtonColor = System.Drawing.Color.Empty
         Me.caML.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -926,7 +926,7 @@ Partial Class Graph_UC
         '
         'caTL
         '
-        Me.caTL.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.One
+        Me.caTL.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.One
         Me.caTL.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caTL.ButtonColor = System.Drawing.Color.Empty
         Me.caTL.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -940,7 +940,7 @@ Partial Class Graph_UC
         '
         'caTC
         '
-        Me.caTC.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.HorizontalAlignment
+        Me.caTC.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.HorizontalAlignment
         Me.caTC.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caTC.ButtonColor = System.Drawing.Color.Empty
         Me.caTC.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -954,7 +954,7 @@ Partial Class Graph_UC
         '
         'caBC
         '
-        Me.caBC.RENVEVIAAlignSelectStyle = RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.HorizontalAlignment
+        Me.caBC.AFTAlignSelectStyle = AFTContentAlign.AFTAlignSelectEnum.HorizontalAlignment
         Me.caBC.BackColor = System.Drawing.SystemColors.ActiveBorder
         Me.caBC.ButtonColor = System.Drawing.Color.Empty
         Me.caBC.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -1246,7 +1246,7 @@ Partial Class Graph_UC
         Me.tblTime.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.tblTime.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.tblTime.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.tblTime.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.tblTime.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         Me.tblTime.ColorThumbInner = System.Drawing.SystemColors.ControlLight
         Me.tblTime.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.tblTime.ColorThumbPen = System.Drawing.SystemColors.ControlDarkDark
@@ -1376,7 +1376,7 @@ Partial Class Graph_UC
         Me.tbTimeDecimals.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.tbTimeDecimals.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.tbTimeDecimals.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.tbTimeDecimals.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.tbTimeDecimals.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         Me.tbTimeDecimals.ColorThumbInner = System.Drawing.SystemColors.ControlLight
         Me.tbTimeDecimals.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.tbTimeDecimals.ColorThumbPen = System.Drawing.SystemColors.ControlDarkDark
@@ -1458,7 +1458,7 @@ Partial Class Graph_UC
         Me.sld_AnimateTime.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.sld_AnimateTime.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.sld_AnimateTime.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.sld_AnimateTime.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.sld_AnimateTime.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         Me.sld_AnimateTime.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.sld_AnimateTime.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.sld_AnimateTime.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -1505,7 +1505,7 @@ Partial Class Graph_UC
         Me.sld_AnimateSpeed.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.sld_AnimateSpeed.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.sld_AnimateSpeed.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.sld_AnimateSpeed.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.sld_AnimateSpeed.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         Me.sld_AnimateSpeed.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.sld_AnimateSpeed.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.sld_AnimateSpeed.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -1616,8 +1616,8 @@ Partial Class Graph_UC
         Me.tb_GR_SelectGraphData.Caption = "Select &Graph Parameters..."
         Me.tb_GR_SelectGraphData.Delimiter = False
         Me.tb_GR_SelectGraphData.Id = 2
-        Me.tb_GR_SelectGraphData.Image = My.Resources.Resources.RENVEVIA16_Graph_SelectGraphData
-        Me.tb_GR_SelectGraphData.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_SelectGraphData
+        Me.tb_GR_SelectGraphData.Image = My.Resources.Resources.AFT16_Graph_SelectGraphData
+        Me.tb_GR_SelectGraphData.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_SelectGraphData
         Me.tb_GR_SelectGraphData.Name = "tb_GR_SelectGraphData"
         Me.tb_GR_SelectGraphData.Text = "Select &Graph Parameters..."
         Me.tb_GR_SelectGraphData.UserData = Nothing
@@ -1627,8 +1627,8 @@ Partial Class Graph_UC
         Me.tb_GR_Copy.Caption = "&Copy Graph Image"
         Me.tb_GR_Copy.Delimiter = False
         Me.tb_GR_Copy.Id = 3
-        Me.tb_GR_Copy.Image = My.Resources.Resources.RENVEVIA16_Graph_Copy
-        Me.tb_GR_Copy.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_Copy
+        Me.tb_GR_Copy.Image = My.Resources.Resources.AFT16_Graph_Copy
+        Me.tb_GR_Copy.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_Copy
         Me.tb_GR_Copy.Name = "tb_GR_Copy"
         Me.tb_GR_Copy.Text = "&Copy Graph Image"
         Me.tb_GR_Copy.UserData = Nothing
@@ -1638,8 +1638,8 @@ Partial Class Graph_UC
         Me.tb_GR_CopyData.Caption = "Copy &X-Y Data"
         Me.tb_GR_CopyData.Delimiter = False
         Me.tb_GR_CopyData.Id = 4
-        Me.tb_GR_CopyData.Image = My.Resources.Resources.RENVEVIA16_Graph_CopyData
-        Me.tb_GR_CopyData.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_CopyData
+        Me.tb_GR_CopyData.Image = My.Resources.Resources.AFT16_Graph_CopyData
+        Me.tb_GR_CopyData.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_CopyData
         Me.tb_GR_CopyData.Name = "tb_GR_CopyData"
         Me.tb_GR_CopyData.Text = "Copy &X-Y Data"
         Me.tb_GR_CopyData.UserData = Nothing
@@ -1649,8 +1649,8 @@ Partial Class Graph_UC
         Me.cmCopyData.Caption = "Copy &X-Y Data"
         Me.cmCopyData.Delimiter = False
         Me.cmCopyData.Id = 20
-        Me.cmCopyData.Image = My.Resources.Resources.RENVEVIA16_Graph_CopyData
-        Me.cmCopyData.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_CopyData
+        Me.cmCopyData.Image = My.Resources.Resources.AFT16_Graph_CopyData
+        Me.cmCopyData.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_CopyData
         Me.cmCopyData.ItemAppearance.Normal.Options.UseImage = True
         Me.cmCopyData.ItemInMenuAppearance.Normal.Options.UseImage = True
         Me.cmCopyData.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_CopyDataMenu), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_CopyDataandHeaders)})
@@ -1684,8 +1684,8 @@ Partial Class Graph_UC
         Me.tb_gr_ShowData.Caption = "Show Data"
         Me.tb_gr_ShowData.Delimiter = False
         Me.tb_gr_ShowData.Id = 5
-        Me.tb_gr_ShowData.Image = My.Resources.Resources.RENVEVIA16_Graph_ShowData
-        Me.tb_gr_ShowData.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_ShowData
+        Me.tb_gr_ShowData.Image = My.Resources.Resources.AFT16_Graph_ShowData
+        Me.tb_gr_ShowData.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_ShowData
         Me.tb_gr_ShowData.Name = "tb_gr_ShowData"
         Me.tb_gr_ShowData.Text = "Show Data"
         Me.tb_gr_ShowData.UserData = Nothing
@@ -1695,8 +1695,8 @@ Partial Class Graph_UC
         Me.tb_Gr_Label.Caption = "Create Annotation..."
         Me.tb_Gr_Label.Delimiter = False
         Me.tb_Gr_Label.Id = 6
-        Me.tb_Gr_Label.Image = My.Resources.Resources.RENVEVIA16_Graph_Label
-        Me.tb_Gr_Label.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_Label
+        Me.tb_Gr_Label.Image = My.Resources.Resources.AFT16_Graph_Label
+        Me.tb_Gr_Label.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_Label
         Me.tb_Gr_Label.Name = "tb_Gr_Label"
         Me.tb_Gr_Label.Text = "Create Annotation..."
         Me.tb_Gr_Label.UserData = Nothing
@@ -1706,8 +1706,8 @@ Partial Class Graph_UC
         Me.tb_gr_ShowPointMarkers.Caption = "Show Point Markers"
         Me.tb_gr_ShowPointMarkers.Delimiter = False
         Me.tb_gr_ShowPointMarkers.Id = 1
-        Me.tb_gr_ShowPointMarkers.Image = My.Resources.Resources.RENVEVIA16_Graph_ShowPointMarkers
-        Me.tb_gr_ShowPointMarkers.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_ShowPointMarkers
+        Me.tb_gr_ShowPointMarkers.Image = My.Resources.Resources.AFT16_Graph_ShowPointMarkers
+        Me.tb_gr_ShowPointMarkers.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_ShowPointMarkers
         Me.tb_gr_ShowPointMarkers.Name = "tb_gr_ShowPointMarkers"
         Me.tb_gr_ShowPointMarkers.Text = "Show Point Markers"
         Me.tb_gr_ShowPointMarkers.UserData = Nothing
@@ -1717,8 +1717,8 @@ Partial Class Graph_UC
         Me.tb_GR_Legend.Caption = "Show Legend"
         Me.tb_GR_Legend.Delimiter = False
         Me.tb_GR_Legend.Id = 8
-        Me.tb_GR_Legend.Image = My.Resources.Resources.RENVEVIA16_Graph_Legend
-        Me.tb_GR_Legend.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_Legend
+        Me.tb_GR_Legend.Image = My.Resources.Resources.AFT16_Graph_Legend
+        Me.tb_GR_Legend.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_Legend
         Me.tb_GR_Legend.Name = "tb_GR_Legend"
         Me.tb_GR_Legend.Text = "Show Legend"
         Me.tb_GR_Legend.UserData = Nothing
@@ -1762,8 +1762,8 @@ Partial Class Graph_UC
         Me.tb_Gr_ShowJctOverlay.Caption = "Show Junction Locations"
         Me.tb_Gr_ShowJctOverlay.Delimiter = False
         Me.tb_Gr_ShowJctOverlay.Id = 7
-        Me.tb_Gr_ShowJctOverlay.Image = My.Resources.Resources.RENVEVIA16_Graph_ShowJctOverlay
-        Me.tb_Gr_ShowJctOverlay.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Graph_ShowJctOverlay
+        Me.tb_Gr_ShowJctOverlay.Image = My.Resources.Resources.AFT16_Graph_ShowJctOverlay
+        Me.tb_Gr_ShowJctOverlay.ImageOptions.Image = My.Resources.Resources.AFT16_Graph_ShowJctOverlay
         Me.tb_Gr_ShowJctOverlay.Name = "tb_Gr_ShowJctOverlay"
         Me.tb_Gr_ShowJctOverlay.Text = "Show Junction Locations"
         Me.tb_Gr_ShowJctOverlay.UserData = Nothing

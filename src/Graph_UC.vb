@@ -104,7 +104,7 @@ Partial Friend Class Graph_UC
     Private SkipSteps As Integer
 
 
-    Friend AnimationGraph As RENVEVIAGraphFunctions.RENVEVIAAnimatedGraphData
+    Friend AnimationGraph As AFTGraphFunctions.RENVEVIAAnimatedGraphData
 
     Private CurrentPointAnnotation As TextAnnotation
 

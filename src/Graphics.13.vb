@@ -224,12 +224,12 @@ Partial Module Graphics
 
 #End Region '"Color Fill Features"
 
-    Partial Friend Class RENVEVIAView_GraphAnnotation
-        Inherits RENVEVIAView_Annotation
+    Partial Friend Class AFTView_GraphAnnotation
+        Inherits AFTView_Annotation
 
 #Region "Objects"
         Friend GraphUIDefinition As Graph_Cls
-        Friend GraphInstruction As RENVEVIAGraphInstruction
+        Friend GraphInstruction As AFTGraphInstruction
         Friend RefreshGraph As Boolean = True
 #End Region
 #Region "GraphDataStructures and Generation"
@@ -241,7 +241,7 @@ Partial Module Graphics
         Friend WithEvents Menu As New ContextMenuStrip
         Friend ButtonBaseSize As Size
 
-        Private GraphData As List(Of RENVEVIAGraphData)
+        Private GraphData As List(Of AFTGraphData)
         Friend Generating As Boolean = False
         Private MouseDown As Boolean = False
         Private X As Single
@@ -254,7 +254,7 @@ Partial Module Graphics
 
         Private ReadOnly Property GraphAnnotationData As GraphAnnotation
             Get
-                Return RENVEVIAAnnotation
+                Return AFTAnnotation
             End Get
         End Property
 
@@ -263,7 +263,7 @@ Partial Module Graphics
             Chart = New ChartControl
 
             UndefinedIcon = New PictureBox
-            UndefinedIcon.Image = My.Resources.renvevia16_AnalysisSetup_Undefined
+            UndefinedIcon.Image = My.Resources.aft16_AnalysisSetup_Undefined
             UndefinedIcon.Size = New Size(16, 16)
             UndefinedIcon.Visible = False
             FORMWorkspace.DiagramWS.Controls.Add(UndefinedIcon)
@@ -300,7 +300,7 @@ Partial Module Graphics
             RemoveSelectionHandles(FORMWorkspace.DiagramWS.Selection)
         End Sub
 
-        Friend Sub ChangeGraphDefinition(ByVal GraphInstructionIn As RENVEVIAGraphInstruction)
+        Friend Sub ChangeGraphDefinition(ByVal GraphInstructionIn As AFTGraphInstruction)
 
             ' Generating stays set for the whole rebuild. RefreshGraph and ReplotInitiated force
             ' GenerateGraph to rebuild even when ReplotAfterRun is off.
@@ -345,7 +345,7 @@ Partial Module Graphics
             ' exists.
             If OutputData.IsThereOutput AndAlso GraphUIDefinition IsNot Nothing And GraphInstruction Is Nothing Then
                 FORMGraphData.GraphParamsLoad(GraphUIDefinition.GetProperties)
-                GraphInstruction = FORMGraphData.BuildRENVEVIAGraphInstruction
+                GraphInstruction = FORMGraphData.BuildAFTGraphInstruction
             End If
 
         End Sub
@@ -370,7 +370,7 @@ Partial Module Graphics
                     Catch ex As Exception
                         ' On failure, a single empty data set is plotted and ReplotInitiated stays
                         ' set, so the next call tries again.
-                        GraphData = New List(Of RENVEVIAGraphData) From {New RENVEVIAGraphData}
+                        GraphData = New List(Of AFTGraphData) From {New AFTGraphData}
                     End Try
 
                 End If
@@ -441,11 +441,11 @@ Partial Module Graphics
             End If
         End Sub
 
-        Public Sub SameYParameterSetScale(ByVal GraphData As RENVEVIAGraphFunctions.RENVEVIAGraphData)
-            Dim GrapInst As RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_Standard
-            If (GraphData IsNot Nothing AndAlso TypeOf (GraphData.GraphInstruction) Is RENVEVIAGraphInstruction_Standard) Then
+        Public Sub SameYParameterSetScale(ByVal GraphData As AFTGraphFunctions.AFTGraphData)
+            Dim GrapInst As AFTGraphFunctions.AFTGraphInstruction_Standard
+            If (GraphData IsNot Nothing AndAlso TypeOf (GraphData.GraphInstruction) Is AFTGraphInstruction_Standard) Then
 
-                GrapInst = CType(GraphData.GraphInstruction, RENVEVIAGraphInstruction_Standard)
+                GrapInst = CType(GraphData.GraphInstruction, AFTGraphInstruction_Standard)
             Else
                 Exit Sub
             End If

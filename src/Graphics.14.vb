@@ -17,20 +17,6 @@ Partial Module Graphics
         Inherits AFTView_Annotation
 
         'Class that handles the user-defined output graph for display in the workspace. 
-        Friend GraphUIDefinition As Graph_Cls
-        Friend GraphInstruction As AFTGraphFunctions.AFTGraphInstruction
-        Friend RefreshGraph As Boolean
-        Friend ButtonBaseSize As Size
-        Friend Generating As Boolean
-        Private MouseDown As Boolean
-        Private X As Single, Y As Single 'used for mouse location
-        Private UnlockPipes, UnlockJcts As List(Of Integer) 'used to keep track of which objects have movability locked due to the Highlight Constituent Objects option on the Graph tab
-        Private DeselectingOtherGAs, ManuallySelecting As Boolean
-        Private WithEvents UndefinedIcon As PictureBox
-        Friend WithEvents Chart As ChartControl
-        Friend WithEvents Button As System.Windows.Forms.Button
-        Friend WithEvents Menu As ContextMenuStrip
-
         Friend Sub ShowGraphDefinitionUI()
             FORMMDIControls.tbGraphList.Visible = True
             FORMMDIControls.tbGraphList.PageVisible = True

@@ -327,7 +327,7 @@ Partial Module Graphics
                 End If
             End If
 
-            .DiagramVR.RENVEVIAPipeDrawStyle = FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle
+            .DiagramVR.AFTPipeDrawStyle = FORMWorkspace.DiagramWS.AFTPipeDrawStyle
             FORMWorkspace.DiagramWS.Invalidate()
             FORMWorkspace.Refresh() 'Bring to last adjustments before bitblt
 
@@ -343,23 +343,23 @@ Partial Module Graphics
         Dim WorkspaceEnumerator As GoLayerCollectionObjectEnumerator = FORMWorkspace.DiagramWS.Document.GetEnumerator
 
         Do While WorkspaceEnumerator.MoveNext
-            If TypeOf WorkspaceEnumerator.Current Is RENVEVIAView_Pipe Then
+            If TypeOf WorkspaceEnumerator.Current Is AFTView_Pipe Then
                 ' Each copy gets a new Pipe_Cls carrying only PipeIndex. The workspace pipe's
                 ' VRObject then points at the copy, which is how the model reaches its VR link.
-                Dim RealLink As RENVEVIAView_Pipe = CType(CType(WorkspaceEnumerator.Current, RENVEVIAView_Pipe).Copy, RENVEVIAView_Pipe)
+                Dim RealLink As AFTView_Pipe = CType(CType(WorkspaceEnumerator.Current, AFTView_Pipe).Copy, AFTView_Pipe)
 
-                Dim WksPipeColor As Color = CType(WorkspaceEnumerator.Current, RENVEVIAView_Pipe).RENVEVIAPipe.WkspLinkPipeColor
+                Dim WksPipeColor As Color = CType(WorkspaceEnumerator.Current, AFTView_Pipe).AFTPipe.WkspLinkPipeColor
 
                 'Get rid of the initial selection point to make a generic RENVEVIAView_Pipe
                 Call RealLink.ClearSelPoints()
 
-                RealLink.RENVEVIAPipe = New Pipe_Cls
-                RealLink.RENVEVIAPipe.PipeIndex = CType(WorkspaceEnumerator.Current, RENVEVIAView_Pipe).RENVEVIAPipe.PipeIndex
+                RealLink.AFTPipe = New Pipe_Cls
+                RealLink.AFTPipe.PipeIndex = CType(WorkspaceEnumerator.Current, AFTView_Pipe).AFTPipe.PipeIndex
                 RealLink.RealLink.Movable = False
                 RealLink.RealLink.Selectable = False
-                CType(WorkspaceEnumerator.Current, RENVEVIAView_Pipe).RENVEVIAPipe.VRObject = RealLink
+                CType(WorkspaceEnumerator.Current, AFTView_Pipe).AFTPipe.VRObject = RealLink
 
-                With CType(WorkspaceEnumerator.Current, RENVEVIAView_Pipe).RENVEVIAPipe
+                With CType(WorkspaceEnumerator.Current, AFTView_Pipe).AFTPipe
 
                     ' Colour map colours apply only when bit 1 of VRColorMapOptions is set and the
                     ' current image has a nonzero VRColorMaps entry. Otherwise WkspLinkPipeColor
@@ -379,12 +379,12 @@ Partial Module Graphics
                     Else
                         'Else - is a color map image.  Change color.
                         Dim clr As Color
-                        clr = GetColorMapColor(CType(WorkspaceEnumerator.Current, RENVEVIAView_Pipe).RENVEVIAPipe.PipeIndex, TimeStep) 'in the workspace file
+                        clr = GetColorMapColor(CType(WorkspaceEnumerator.Current, AFTView_Pipe).AFTPipe.PipeIndex, TimeStep) 'in the workspace file
                         RealLink.ColorMapColor = clr
                     End If
 
                     'Size the line width
-                    RealLink.ColorMapLineThickness = GetPipeThickness(CType(WorkspaceEnumerator.Current, RENVEVIAView_Pipe).RENVEVIAPipe)
+                    RealLink.ColorMapLineThickness = GetPipeThickness(CType(WorkspaceEnumerator.Current, AFTView_Pipe).AFTPipe)
                     ' Closed-pipe styling needs ShowOnWorkspace = 5, UseClosedSymbols = -1 and
                     ' ModelStatus 1, 3 or 4. It then forces thickness 2 over the value from
                     ' GetPipeThickness.
@@ -412,24 +412,24 @@ Partial Module Graphics
                 ' document but is neither visible nor printable.
                 FORMVisual.DiagramVR.Document.Add(RealLink)
                 ' Insert the appropriate location for the label...
-                If GetBit(5, CType(WorkspaceEnumerator.Current, RENVEVIAView_Pipe).RENVEVIAPipe.ShowOnVR) <> 1 Then
+                If GetBit(5, CType(WorkspaceEnumerator.Current, AFTView_Pipe).AFTPipe.ShowOnVR) <> 1 Then
                     RealLink.RealLink.Visible = False
                     RealLink.RealLink.Printable = False
                 End If
             End If
 
-            If TypeOf WorkspaceEnumerator.Current Is RENVEVIAView_Junction Then
+            If TypeOf WorkspaceEnumerator.Current Is AFTView_Junction Then
                 ' The junction copy carries only JctIndex and SpecialCondition from the workspace
                 ' junction.
-                Dim RealNode As RENVEVIAView_Junction = CType(CType(WorkspaceEnumerator.Current, RENVEVIAView_Junction).Copy, RENVEVIAView_Junction)
-                RealNode.RENVEVIAJunction = New JunctionCommon
-                RealNode.RENVEVIAJunction.JctIndex = CType(WorkspaceEnumerator.Current, RENVEVIAView_Junction).RENVEVIAJunction.JctIndex
-                RealNode.RENVEVIAJunction.SpecialCondition = CType(WorkspaceEnumerator.Current, RENVEVIAView_Junction).RENVEVIAJunction.SpecialCondition
+                Dim RealNode As AFTView_Junction = CType(CType(WorkspaceEnumerator.Current, AFTView_Junction).Copy, AFTView_Junction)
+                RealNode.AFTJunction = New JunctionCommon
+                RealNode.AFTJunction.JctIndex = CType(WorkspaceEnumerator.Current, AFTView_Junction).AFTJunction.JctIndex
+                RealNode.AFTJunction.SpecialCondition = CType(WorkspaceEnumerator.Current, AFTView_Junction).AFTJunction.SpecialCondition
                 RealNode.Movable = False
                 RealNode.Selectable = False
-                CType(WorkspaceEnumerator.Current, RENVEVIAView_Junction).RENVEVIAJunction.VRObject = RealNode
+                CType(WorkspaceEnumerator.Current, AFTView_Junction).AFTJunction.VRObject = RealNode
 
-                If GetBit(5, CType(WorkspaceEnumerator.Current, RENVEVIAView_Junction).RENVEVIAJunction.ShowOnVR) <> 1 Then
+                If GetBit(5, CType(WorkspaceEnumerator.Current, AFTView_Junction).AFTJunction.ShowOnVR) <> 1 Then
                     RealNode.Visible = False
                     RealNode.Printable = False
                 End If
@@ -438,28 +438,28 @@ Partial Module Graphics
 
             'This will add annotations to the ViewReport screen
             '2/10/09 Add option to flag leader
-            If TypeOf WorkspaceEnumerator.Current Is RENVEVIAView_Annotation Then
-                Dim RealAnnotation As RENVEVIAView_Annotation = CType(CType(WorkspaceEnumerator.Current, RENVEVIAView_Annotation).Copy, RENVEVIAView_Annotation)
+            If TypeOf WorkspaceEnumerator.Current Is AFTView_Annotation Then
+                Dim RealAnnotation As AFTView_Annotation = CType(CType(WorkspaceEnumerator.Current, AFTView_Annotation).Copy, AFTView_Annotation)
                 ' The copy is given the workspace annotation's own RENVEVIAAnnotation rather than a
                 ' new one, unlike pipes and junctions. Its line is copied separately and both are
                 ' added to the document.
-                RealAnnotation.RENVEVIAAnnotation = CType(WorkspaceEnumerator.Current, RENVEVIAView_Annotation).RENVEVIAAnnotation
-                Dim RealLine As RENVEVIADiagramAnnotationLine = CType(RealAnnotation.Line.Copy, RENVEVIADiagramAnnotationLine)
+                RealAnnotation.AFTAnnotation = CType(WorkspaceEnumerator.Current, AFTView_Annotation).AFTAnnotation
+                Dim RealLine As AFTDiagramAnnotationLine = CType(RealAnnotation.Line.Copy, AFTDiagramAnnotationLine)
                 RealAnnotation.Line = RealLine
                 RealAnnotation.Selectable = True
                 RealAnnotation.Line.Selectable = True
-                CType(WorkspaceEnumerator.Current, RENVEVIAView_Annotation).RENVEVIAAnnotation.VRObject = RealAnnotation
+                CType(WorkspaceEnumerator.Current, AFTView_Annotation).AFTAnnotation.VRObject = RealAnnotation
                 FORMVisual.DiagramVR.Document.Add(RealAnnotation)
                 FORMVisual.DiagramVR.Document.Add(RealLine)
             End If
 
-            If TypeOf WorkspaceEnumerator.Current Is RENVEVIADiagramHexLink Then
-                Dim RealBLink As RENVEVIADiagramHexLink = CType(CType(WorkspaceEnumerator.Current, RENVEVIADiagramHexLink).Copy, RENVEVIADiagramHexLink)
+            If TypeOf WorkspaceEnumerator.Current Is AFTDiagramHexLink Then
+                Dim RealBLink As AFTDiagramHexLink = CType(CType(WorkspaceEnumerator.Current, AFTDiagramHexLink).Copy, AFTDiagramHexLink)
                 RealBLink.Movable = False
                 RealBLink.Selectable = False
                 RealBLink.Visible = True
                 ' The VR hex link keeps a reference to its workspace original.
-                RealBLink.ParentRENVEVIADiagramHexLink = CType(WorkspaceEnumerator.Current, RENVEVIADiagramHexLink)
+                RealBLink.ParentAFTDiagramHexLink = CType(WorkspaceEnumerator.Current, AFTDiagramHexLink)
                 FORMVisual.DiagramVR.Document.Add(RealBLink)
             End If
         Loop
@@ -493,7 +493,7 @@ Partial Module Graphics
 
         'Restore the original selection into the Workspace Diagram.
         'This should not be set until the drawing of the Visual Report is done
-        FORMWorkspace.DiagramWS.RENVEVIASelectAll()
+        FORMWorkspace.DiagramWS.AFTSelectAll()
         FORMWorkspace.DiagramWS.Selection.Clear()
         For Each TempGoObject As GoObject In SaveSelection
             FORMWorkspace.DiagramWS.Selection.Add(TempGoObject)

@@ -282,8 +282,8 @@ Partial Module Graphics
                     For AnnotationIndex = 1 To .NumAnnotations
                         ' Graph annotations are only flagged to refresh, not cleared, so they
                         ' redraw from the new data.
-                        If TypeOf .Annotation(AnnotationIndex).GoAnnotation Is RENVEVIAView_GraphAnnotation Then
-                            CType(.Annotation(AnnotationIndex).GoAnnotation, RENVEVIAView_GraphAnnotation).RefreshGraph = True
+                        If TypeOf .Annotation(AnnotationIndex).GoAnnotation Is AFTView_GraphAnnotation Then
+                            CType(.Annotation(AnnotationIndex).GoAnnotation, AFTView_GraphAnnotation).RefreshGraph = True
                         End If
                     Next
                 End With
@@ -604,7 +604,7 @@ Partial Module Graphics
     ''' <remarks></remarks>
     Friend Sub PlaceVRTitleTextOnDiagram()
         Dim FontSizeRatio As Single
-        Dim TitleText As GoRENVEVIAText
+        Dim TitleText As GoAFTText
         Dim strText As String
 
         FontSizeRatio = FORMVisual.Zoom

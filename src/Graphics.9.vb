@@ -50,7 +50,7 @@ Partial Module Graphics
 
         ' The icon goes inside the control. For control types DisplayIconOnControl does not
         ' handle, it is added but keeps its default location and gets no tooltip.
-        DisplayIconOnControl(Control, Direction, My.Resources.renvevia16_AnalysisSetup_Undefined, &H80000001, ToolTip, ToolTipMessage)
+        DisplayIconOnControl(Control, Direction, My.Resources.aft16_AnalysisSetup_Undefined, &H80000001, ToolTip, ToolTipMessage)
 
     End Sub
 
@@ -304,7 +304,7 @@ Partial Module Graphics
                                                               ByRef ErrorFlag As Integer, ByVal SetJctToDeterminedArrangement As Boolean)
 
 
-        Dim RENVEVIAAngles As String = JctObj(jctIndex).GoJunction.RENVEVIAPipeAnglesStringWithPipeTags
+        Dim RENVEVIAAngles As String = JctObj(jctIndex).GoJunction.AFTPipeAnglesStringWithPipeTags
 
 
         Dim RENVEVIAAnglesSorted As New SortedList(Of Integer, Integer)

@@ -480,7 +480,7 @@ Partial Module Graphics
 
     End Function
 
-    Public Sub CopyGraphData(LocalGraph As AFTGraph,
+    Public Sub CopyGraphData(LocalGraph As RENVEVIAGraph,
                                 Optional ParentForm As System.Windows.Forms.Form = Nothing)
 
         ' The text comes from the graph's own GetDataString and replaces the current clipboard

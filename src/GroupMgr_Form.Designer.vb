@@ -25,7 +25,7 @@ Partial Class GroupMgr_Form
 	Public WithEvents OPT_DisplayPipes_Selected As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_DisplayPipes_All As System.Windows.Forms.RadioButton
 	Public WithEvents BTN_SelectPipes_None As System.Windows.Forms.Button
-	Public WithEvents LST_ShowPipes As AFTCheckedListBox
+	Public WithEvents LST_ShowPipes As RENVEVIACheckedListBox
 	Public WithEvents BTN_SelectPipes_All As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectSpecialPipes As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectPipes_Invert As System.Windows.Forms.Button
@@ -35,7 +35,7 @@ Partial Class GroupMgr_Form
 	Public WithEvents OPT_DisplayJcts_Selected As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_DisplayJcts_All As System.Windows.Forms.RadioButton
 	Public WithEvents BTN_SelectSpecialJcts As System.Windows.Forms.Button
-	Public WithEvents LST_ShowJcts As AFTCheckedListBox
+	Public WithEvents LST_ShowJcts As RENVEVIACheckedListBox
 	Public WithEvents BTN_SelectJcts_All As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectJcts_None As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectJcts_Invert As System.Windows.Forms.Button
@@ -44,13 +44,13 @@ Partial Class GroupMgr_Form
 	Public WithEvents FRM_ShowJcts As System.Windows.Forms.GroupBox
 	Public WithEvents OPT_DisplaySubgroups_Selected As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_DisplaySubgroups_All As System.Windows.Forms.RadioButton
-	Public WithEvents LST_ShowGroups As AFTCheckedListBox
+	Public WithEvents LST_ShowGroups As RENVEVIACheckedListBox
 	Public WithEvents BTN_SelectGroups_All As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectGroups_None As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectGroups_Invert As System.Windows.Forms.Button
 	Public WithEvents LBL_SubgroupCount As System.Windows.Forms.Label
 	Public WithEvents FRM_ShowGroups As System.Windows.Forms.GroupBox
-	Public WithEvents LST_DefinedGroups As AFTListBox
+	Public WithEvents LST_DefinedGroups As RENVEVIAListBox
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_CreateGroup As System.Windows.Forms.Button
 	Public WithEvents BTN_RenameGroup As System.Windows.Forms.Button
@@ -76,7 +76,7 @@ Partial Class GroupMgr_Form
         Me.OPT_Filters_ChangeTogether = New System.Windows.Forms.RadioButton()
         Me.FRM_ShowPipes = New System.Windows.Forms.GroupBox()
         Me.BTN_SelectPipes_None = New System.Windows.Forms.Button()
-        Me.LST_ShowPipes = New AFTCheckedListBox()
+        Me.LST_ShowPipes = New RENVEVIACheckedListBox()
         Me.BTN_SelectPipes_All = New System.Windows.Forms.Button()
         Me.BTN_SelectSpecialPipes = New System.Windows.Forms.Button()
         Me.BTN_SelectPipes_Invert = New System.Windows.Forms.Button()
@@ -84,14 +84,14 @@ Partial Class GroupMgr_Form
         Me.LBL_PipeCount = New System.Windows.Forms.Label()
         Me.FRM_ShowJcts = New System.Windows.Forms.GroupBox()
         Me.BTN_SelectSpecialJcts = New System.Windows.Forms.Button()
-        Me.LST_ShowJcts = New AFTCheckedListBox()
+        Me.LST_ShowJcts = New RENVEVIACheckedListBox()
         Me.BTN_SelectJcts_All = New System.Windows.Forms.Button()
         Me.BTN_SelectJcts_None = New System.Windows.Forms.Button()
         Me.BTN_SelectJcts_Invert = New System.Windows.Forms.Button()
         Me.BTN_SelectJcts_Workspace = New System.Windows.Forms.Button()
         Me.LBL_JctCount = New System.Windows.Forms.Label()
         Me.FRM_ShowGroups = New System.Windows.Forms.GroupBox()
-        Me.LST_ShowGroups = New AFTCheckedListBox()
+        Me.LST_ShowGroups = New RENVEVIACheckedListBox()
         Me.BTN_SelectGroups_All = New System.Windows.Forms.Button()
         Me.BTN_SelectGroups_None = New System.Windows.Forms.Button()
         Me.BTN_SelectGroups_Invert = New System.Windows.Forms.Button()
@@ -103,7 +103,7 @@ Partial Class GroupMgr_Form
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.LBL_DefinedGroups = New System.Windows.Forms.Label()
-        Me.LST_DefinedGroups = New AFTListBox()
+        Me.LST_DefinedGroups = New RENVEVIAListBox()
         Me.FRM_Filters.SuspendLayout()
         Me.FRM_ShowPipes.SuspendLayout()
         Me.FRM_ShowJcts.SuspendLayout()

@@ -110,11 +110,11 @@ TryAgain:
         mvarCurrentGroup = 0
 		LoadFlag = False
 		
-		Dim GrpToSelect As AFTListBoxItem
+		Dim GrpToSelect As AFTListItem
 		
 		' LoadFlag is False again, so selecting the new name raises SelectedIndexChanged. That
 		' clears the check lists and makes the new group current.
-		LST_DefinedGroups.AFTListSetSelectedItem(NewName, True)
+		LST_DefinedGroups.RENVEVIAListSetSelectedItem(NewName, True)
         
 		GrpToSelect = LST_DefinedGroups.SelectedItem
 		' Ndx is the new group's index in WkspGroups.
@@ -122,8 +122,8 @@ TryAgain:
 		
 		' The new group starts with the pipes and junctions selected in the workspace. Rows with
 		' Value 0 are skipped.
-		For PipeNdx = 0 To LST_ShowPipes.AFTList.Count - 1
-			PipeNum = LST_ShowPipes.AFTList.Item(PipeNdx).Value
+		For PipeNdx = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
+			PipeNum = LST_ShowPipes.RENVEVIAList.Item(PipeNdx).Value
 			If PipeNum > 0 Then
 				If PipeObj(PipeNum).Selected Then
                     LST_ShowPipes.SetItemChecked(PipeNdx, True)
@@ -135,8 +135,8 @@ TryAgain:
 
 		LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipes, MaxPipeIndex, "Selected:")
 		
-		For PipeNdx = 0 To LST_ShowJcts.AFTList.Count - 1
-			JctNum = LST_ShowJcts.AFTList.Item(PipeNdx).Value
+		For PipeNdx = 0 To LST_ShowJcts.RENVEVIAList.Count - 1
+			JctNum = LST_ShowJcts.RENVEVIAList.Item(PipeNdx).Value
 			If JctNum > 0 Then
 				If JctObj(JctNum).Selected Then
                     LST_ShowJcts.SetItemChecked(PipeNdx, True)
@@ -324,8 +324,8 @@ TryAgain:
 
         ' Selecting the renamed group by name raises SelectedIndexChanged. Because LoadFlag is
         ' False again, this reloads the group's members.
-        For ListIter = 0 To LST_DefinedGroups.AFTList.Count - 1
-            If LST_DefinedGroups.AFTList.Item(ListIter).Name = NewName Then
+        For ListIter = 0 To LST_DefinedGroups.RENVEVIAList.Count - 1
+            If LST_DefinedGroups.RENVEVIAList.Item(ListIter).Name = NewName Then
                 LST_DefinedGroups.SetSelected(ListIter, True)
                 Exit For
             End If
@@ -341,15 +341,15 @@ PROC_ERR:
     Private Sub BTN_SelectSpecialJcts_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SelectSpecialJcts.Click
         Dim IdentNum, Ndx, JctNdx As Integer
         Dim CancelledFlag As Boolean
-        Dim TempJctList As AFTCheckedListBox
+        Dim TempJctList As RENVEVIACheckedListBox
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim ssJcts As New SelectSpecial_Form(False)
         With ssJcts
             .AllowOnlyObjType = 1
             'Fill the temporary array
-            For JctNdx = 0 To .LST_ShowJcts.AFTList.Count - 1
-                IdentNum = .LST_ShowJcts.AFTList.Item(JctNdx).Value
-                Ndx = LST_ShowJcts.AFTListGetIndex(IdentNum)
+            For JctNdx = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
+                IdentNum = .LST_ShowJcts.RENVEVIAList.Item(JctNdx).Value
+                Ndx = LST_ShowJcts.RENVEVIAListGetIndex(IdentNum)
                 If LST_ShowJcts.GetItemChecked(JctNdx) Then
                     .LST_ShowJcts.SetItemChecked(Ndx, True)
                 Else
@@ -367,9 +367,9 @@ PROC_ERR:
         LST_ShowJcts.Visible = False
 
         With ssJcts
-            For JctNdx = 0 To .LST_ShowJcts.AFTList.Count - 1
-                IdentNum = .LST_ShowJcts.AFTList.Item(JctNdx).Value
-                Ndx = LST_ShowJcts.AFTListGetIndex(IdentNum)
+            For JctNdx = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
+                IdentNum = .LST_ShowJcts.RENVEVIAList.Item(JctNdx).Value
+                Ndx = LST_ShowJcts.RENVEVIAListGetIndex(IdentNum)
                 If .LST_ShowJcts.GetItemChecked(JctNdx) Then
                     LST_ShowJcts.SetItemChecked(Ndx, True)
                     ' As for pipes, the current group is updated directly. Rows with Value 0 are
@@ -393,15 +393,15 @@ PROC_ERR:
 
         Dim IdentNum, Ndx, PipeNdx As Integer
         Dim CancelledFlag As Boolean
-        Dim TempPipeList As AFTCheckedListBox
+        Dim TempPipeList As RENVEVIACheckedListBox
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim ssPipes As New SelectSpecial_Form(False)
         With ssPipes
             .AllowOnlyObjType = 2
             'Fill the temporary array
-            For PipeNdx = 0 To .LST_ShowPipes.AFTList.Count - 1
-                IdentNum = .LST_ShowPipes.AFTList.Item(PipeNdx).Value
-                Ndx = LST_ShowPipes.AFTListGetIndex(IdentNum)
+            For PipeNdx = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
+                IdentNum = .LST_ShowPipes.RENVEVIAList.Item(PipeNdx).Value
+                Ndx = LST_ShowPipes.RENVEVIAListGetIndex(IdentNum)
                 ' The two lists are matched by Value, not by row, because Select Special may order
                 ' or hold rows differently. Ndx is below 0 when the pipe is missing from this
                 ' form's list, and the row is then left unchecked.
@@ -425,9 +425,9 @@ PROC_ERR:
         LST_ShowPipes.Visible = False
 
         With ssPipes
-            For PipeNdx = 0 To .LST_ShowPipes.AFTList.Count - 1
-                IdentNum = LST_ShowPipes.AFTList.Item(PipeNdx).Value
-                Ndx = .LST_ShowPipes.AFTListGetIndex(IdentNum)
+            For PipeNdx = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
+                IdentNum = LST_ShowPipes.RENVEVIAList.Item(PipeNdx).Value
+                Ndx = .LST_ShowPipes.RENVEVIAListGetIndex(IdentNum)
                 ' A pipe missing from the other list is unchecked here.
                 If Ndx >= 0 Then
                     If .LST_ShowPipes.GetItemChecked(Ndx) Then
@@ -531,7 +531,7 @@ PROC_ERR:
         Else
             ' Any nonzero count selects the first group of the sorted list. LoadFlag is False
             ' here, so that group's members load at once.
-            If LST_DefinedGroups.AFTList.Count Then LST_DefinedGroups.SelectedIndex = 0
+            If LST_DefinedGroups.RENVEVIAList.Count Then LST_DefinedGroups.SelectedIndex = 0
         End If
 
         'Show the form
@@ -544,7 +544,7 @@ PROC_ERR:
 
         Dim ActualLoadFlag As Boolean
 
-        Dim GrpObj As AFTListBoxItem
+        Dim GrpObj As AFTListItem
 
         ActualLoadFlag = LoadFlag
         If LoadFlag Then Exit Sub
@@ -604,7 +604,7 @@ PROC_ERR:
         With LST_ShowGroups
             If e.Index < 0 Then Exit Sub
             Selected = (e.NewValue = System.Windows.Forms.CheckState.Checked)
-            IdentNum = .AFTList.Item(e.Index).Value
+            IdentNum = .RENVEVIAList.Item(e.Index).Value
         End With
         If IdentNum = 0 Then Exit Sub
 
@@ -641,7 +641,7 @@ PROC_ERR:
         With LST_ShowJcts
             If e.Index < 0 Then Exit Sub
             Selected = (e.NewValue = System.Windows.Forms.CheckState.Checked)
-            IdentNum = .AFTList.Item(e.Index).Value
+            IdentNum = .RENVEVIAList.Item(e.Index).Value
         End With
         If IdentNum = 0 Then Exit Sub
 
@@ -675,7 +675,7 @@ PROC_ERR:
             ' ItemCheck fires before the check state changes, so the new state comes from
             ' e.NewValue. GetItemChecked would still return the old state.
             Selected = (e.NewValue = System.Windows.Forms.CheckState.Checked)
-            IdentNum = .AFTList.Item(e.Index).Value
+            IdentNum = .RENVEVIAList.Item(e.Index).Value
         End With
         ' Rows whose Value is 0 are not pipes and are never added to or removed from a group.
         If IdentNum = 0 Then Exit Sub
@@ -710,11 +710,11 @@ PROC_ERR:
         Pipe_Mod.LoadPipesIntoList(LST_ShowPipes, False, False, False, Pipe_Mod.pipeListLoadType.All, -1)
         ' Sized 0..MaxPipeIndex: one slot per possible row plus the unused slot 0.
         ReDim PipeDisplayNum(MaxPipeIndex)
-        For TempNdx = 0 To LST_ShowPipes.AFTList.Count - 1
+        For TempNdx = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
             ' PipeDisplayNum is 1-based. The pipe number of row r goes into slot r+1, so slot 0
             ' stays unused and a PipeNdx of 0 below can mean "not found". For example, rows 0, 1
             ' and 2 holding pipes numbered 7, 3 and 9 fill slots 1, 2 and 3 with 7, 3 and 9.
-            PipeDisplayNum(TempNdx + 1) = PipeObj(LST_ShowPipes.AFTList.Item(TempNdx).Value).Number
+            PipeDisplayNum(TempNdx + 1) = PipeObj(LST_ShowPipes.RENVEVIAList.Item(TempNdx).Value).Number
         Next
 
         ' Set only after the reload and before the members are checked. The ItemCheck handler then
@@ -770,10 +770,10 @@ PROC_ERR:
 
         Junction_Mod.LoadJctsIntoList(LST_ShowJcts, 0, False, 0, False, False, True, True, -1)
         ReDim JctDisplayNum(MaxJctIndex)
-        For TempNdx = 0 To LST_ShowJcts.AFTList.Count - 1
+        For TempNdx = 0 To LST_ShowJcts.RENVEVIAList.Count - 1
             ' Same 1-based layout as the pipe version. Row r's junction number goes into slot r+1,
             ' and slot 0 is unused.
-            JctDisplayNum(TempNdx + 1) = JctObj(LST_ShowJcts.AFTList.Item(TempNdx).Value).Number
+            JctDisplayNum(TempNdx + 1) = JctObj(LST_ShowJcts.RENVEVIAList.Item(TempNdx).Value).Number
         Next
 
         ' Raised after the reload so the checks below do not reach the ItemCheck handler and are
@@ -843,11 +843,11 @@ PROC_ERR:
         With LST_ShowGroups
             .Visible = False
             NewStatus = True
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 .SelectedIndex = i
                 If NewStatus <> .GetItemChecked(i) Then .SetItemChecked(i, NewStatus)
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .SelectedIndex = -1
             .Visible = True
         End With
@@ -860,12 +860,12 @@ PROC_ERR:
 
         With LST_ShowGroups
             .Visible = False
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 .SelectedIndex = i
                 .SetItemChecked(i, Not .GetItemChecked(i))
             Next
             .ClearSelected()
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -879,12 +879,12 @@ PROC_ERR:
         With LST_ShowGroups
             .Visible = False
             NewStatus = False
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 .SelectedIndex = i
                 If NewStatus <> .GetItemChecked(i) Then .SetItemChecked(i, NewStatus)
             Next
             .ClearSelected()
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -898,10 +898,10 @@ PROC_ERR:
         With LST_ShowJcts
             .Visible = False
             NewStatus = True
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 If NewStatus <> .GetItemChecked(i) Then .SetItemChecked(i, NewStatus)
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -913,10 +913,10 @@ PROC_ERR:
 
         With LST_ShowJcts
             .Visible = False
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 .SetItemChecked(i, Not .GetItemChecked(i))
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -930,10 +930,10 @@ PROC_ERR:
         With LST_ShowJcts
             .Visible = False
             NewStatus = False
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 If NewStatus <> .GetItemChecked(i) Then .SetItemChecked(i, NewStatus)
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -946,15 +946,15 @@ PROC_ERR:
 
         With LST_ShowJcts
             .Visible = False
-            For i = 0 To .AFTList.Count - 1
-                If JctObj(LST_ShowJcts.AFTList.Item(i).Value).Selected Then
+            For i = 0 To .RENVEVIAList.Count - 1
+                If JctObj(LST_ShowJcts.RENVEVIAList.Item(i).Value).Selected Then
                     NewStatus = True
                 Else
                     NewStatus = False
                 End If
                 If NewStatus <> .GetItemChecked(i) Then .SetItemChecked(i, NewStatus)
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -969,12 +969,12 @@ PROC_ERR:
             ' The list is hidden while rows are changed one by one, then shown again.
             .Visible = False
             NewStatus = True
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 ' Rows already in the wanted state are skipped. Every other change fires
                 ' ItemCheck, which adds or removes the pipe in the current group immediately.
                 If NewStatus <> .GetItemChecked(i) Then .SetItemChecked(i, NewStatus)
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -986,12 +986,12 @@ PROC_ERR:
 
         With LST_ShowPipes
             .Visible = False
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 ' Every row changes, so every row fires ItemCheck and flips its membership in the
                 ' current group.
                 .SetItemChecked(i, Not .GetItemChecked(i))
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -1005,10 +1005,10 @@ PROC_ERR:
         With LST_ShowPipes
             .Visible = False
             NewStatus = False
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 If NewStatus <> .GetItemChecked(i) Then .SetItemChecked(i, NewStatus)
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 
@@ -1021,17 +1021,17 @@ PROC_ERR:
 
         With LST_ShowPipes
             .Visible = False
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 ' Copies the workspace selection into the check marks. As with All and None, each
                 ' changed row updates group membership through ItemCheck.
-                If PipeObj(LST_ShowPipes.AFTList.Item(i).Value).Selected Then
+                If PipeObj(LST_ShowPipes.RENVEVIAList.Item(i).Value).Selected Then
                     NewStatus = True
                 Else
                     NewStatus = False
                 End If
                 If NewStatus <> .GetItemChecked(i) Then .SetItemChecked(i, NewStatus)
             Next
-            If .AFTList.Count > 0 Then .TopIndex = 0
+            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
             .Visible = True
         End With
 

@@ -45,30 +45,30 @@ Partial Class GuideDirectionBubble_Form
         SetBounds(Left, Top, Width, CInt(bubbleHeight))
         Select Case direction
             Case pointDirectionEnum.Down
-                pbRight.Image = AFTJunctionImages.ReplaceColor(My.Resources.guidedownarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guidedownarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
                 pbRight.Dock = DockStyle.Bottom
                 ' Puts the bubble above loc, with its bottom edge at loc.Y.
                 Location = New Point(loc.X, loc.Y - Height)
                 Exit Select
             Case pointDirectionEnum.Left
-                pbRight.Image = AFTJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
                 Exit Select
             Case pointDirectionEnum.RightBottom
-                pbRight.Image = AFTJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
                 pbRight.Dock = DockStyle.Bottom
                 ' Puts the bubble's bottom edge 26 pixels below loc.Y, so the bottom-docked arrow
                 ' lines up near the target.
                 Location = New Point(loc.X, loc.Y - Height + 26)
                 Exit Select
             Case pointDirectionEnum.LeftBottom
-                pbLeft.Image = AFTJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
+                pbLeft.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
                 pbLeft.Dock = DockStyle.Bottom
                 pbRight.Visible = False
                 pbLeft.Visible = True
                 Location = New Point(loc.X, loc.Y - Height + 26)
                 Exit Select
             Case pointDirectionEnum.RightTop
-                pbRight.Image = AFTJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, ComponentData.GuideSettings.DirectionBubbleArrowColor)
                 pbRight.Dock = DockStyle.Top
                 Location = loc
             Case pointDirectionEnum.None

@@ -8,63 +8,6 @@ Partial Friend Class HeatExchanger
 
 #Region "declarations"
 
-	Public HexType As Integer
-	Public LossType As Integer
-	''' <summary>
-	''' Holds the heat rate for HexType 0 and the control temperature for HexType 7 or 8.
-	''' </summary>
-	Public HeatRate As Single
-	Public HeatRateUnits As String
-	Public MetalConductivity As Single
-	Public MetalConductivityUnits As String
-	Public MetalThickness As Single
-	Public MetalThicknessUnits As String
-	Public ConvectionCoeff_Ref As Single
-	Public ConvectionCoeffUnits_Ref As String
-	Public MassFlow_Ref As Single
-	Public MassFlowUnits_Ref As String
-	Public DynamicViscosity_Ref As Single
-	Public DynamicViscosityUnits_Ref As String
-	Public ReynoldsRatioExponent As Single
-	Public SecondFlowRate As Single
-	Public SecondFlowRateUnits As String
-	Public SecondSpecificHeat As Single
-	Public SecondSpecificHeatUnits As String
-	Public SecondInletTemp As Single
-	Public SecondInletTempUnits As String
-	Public SecondArea As Single
-	Public SecondAreaUnits As String
-	''' <summary>
-	''' Overall U used when OverallUCalculationMode is Constant, and copied to the linked exchanger
-	''' in that mode.
-	''' </summary>
-	Public SecondConvCoefficient As Single
-	Public SecondConvCoefficientUnits As String
-	''' <summary>
-	''' Secondary convective coefficient, edited only in Estimated mode.
-	''' </summary>
-	Public SecondConvectionCoefficient As Single
-	Public SecondConvectionCoefficientUnits As String
-	Public OverallUCalculationMode As OverallUMode
-	Public DesignFactorHeatTransfer As Single
-
-	''' <summary>
-	''' Writing this field directly skips the LossValueUser setter, so the solver loss value does
-	''' not follow it.
-	''' </summary>
-	Public mvarUserLossValue As Single
-	''' <summary>
-	''' Tag number of the paired exchanger. Zero means there is no link.
-	''' </summary>
-	Public LinkThermalToHexNumber As Integer
-	Private mvarLossMultipliers As RawDataSet
-	Private mvarBaseAreaSqFt As Single '           square feet
-	Private mvarSolverLossValue As Single
-	Public LinkThermalToHexIndex As Integer '    index for recursion
-	Public ParentJctIndex As Integer
-	Private mvarHexTubeObj As Pipe_Cls
-	Private mvarLossMultiplierValue As Single    'Value of loss multiplier held for automation transfer/transport.
-
 #End Region
 
 #Region "thermal methods"

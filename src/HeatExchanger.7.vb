@@ -368,14 +368,14 @@ Partial Friend Class HeatExchanger
     ''' Every item's check state is set explicitly, so items that were checked but are not selected
     ''' now become unchecked. An empty list leaves the loop without running.
     ''' </summary>
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
         Dim N As Integer
 
         With LocalList
-            For N = 0 To (.AFTList.Count - 1)
+            For N = 0 To (.RENVEVIAList.Count - 1)
                 ' The item at position N is assumed to be the checked-list item N, and its Value
                 ' is used as the parameter number.
-                .SetItemChecked(N, JctTypeMDParamIsSelected(LocalList.AFTList(N).Value))
+                .SetItemChecked(N, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(N).Value))
             Next N
         End With
 

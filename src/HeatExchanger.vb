@@ -16,6 +16,9 @@ Partial Friend Class HeatExchanger
     Public CurveFitType As Integer
     Public NumCurveFitConsts As Integer
     Private mvarCurveFitConstant() As Single
+    ''' <summary>
+    ''' Holds the heat rate for HexType 0 and the control temperature for HexType 7 or 8.
+    ''' </summary>
     Public HeatRate As Single
 
 
@@ -39,8 +42,15 @@ Partial Friend Class HeatExchanger
     Public SecondInletTempUnits As String
     Public SecondArea As Single
     Public SecondAreaUnits As String
+    ''' <summary>
+    ''' Overall U used when OverallUCalculationMode is Constant, and copied to the linked exchanger
+    ''' in that mode.
+    ''' </summary>
     Public SecondConvCoefficient As Single
     Public SecondConvCoefficientUnits As String
+    ''' <summary>
+    ''' Secondary convective coefficient, edited only in Estimated mode.
+    ''' </summary>
     Public SecondConvectionCoefficient As Single
     Public SecondConvectionCoefficientUnits As String
     Public OverallUCalculationMode As OverallUMode
@@ -54,6 +64,10 @@ Partial Friend Class HeatExchanger
     Public NumHeatRateCurveFitConsts As Integer ','curve fit parameters
     Private mvarHeatRateCurveFitConstant() As Single
     Public DesignFactorHeatTransfer As Single
+    ''' <summary>
+    ''' Writing this field directly skips the LossValueUser setter, so the solver loss value does
+    ''' not follow it.
+    ''' </summary>
     Public mvarUserLossValue As Single
     Private mvarBaseAreaType As Integer
     Private mvarBaseAreaValue As Single

@@ -105,7 +105,7 @@ Partial Friend Class HeatExchanger
                 Or (OrigFileAppNum = appNumbers.appNumberImpulse And ConvertFromVer <= 4.0#) _
                 Or (OrigFileAppNum = appNumbers.appNumberMercury And ConvertFromVer <= 4.0#) _
                 Or (OrigFileAppNum = appNumbers.appNumberTitan And ConvertFromVer <= 4.0#) Then
-                ConvertOldAFTMaterial(TubeMaterial, TubeSize, TubeType)
+                ConvertOldRENVEVIAMaterial(TubeMaterial, TubeSize, TubeType)
             End If
             
             GetSingleData(DataString, IPos, SepType, TubeID, ErrFlag)

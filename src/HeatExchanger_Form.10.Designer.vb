@@ -1,11 +1,11 @@
 Partial Class HeatExchanger_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_SecondEvent As Windows.Forms.TextBox
     Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
-    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_SecondEvent As Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
@@ -14,14 +14,14 @@ Partial Class HeatExchanger_Form
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
-    Public WithEvents TAB_TransientData As AFTTab
-    Public WithEvents TAB_TransientData_FirstTransient As AFTTabPage
+    Public WithEvents TAB_TransientData As RENVEVIATab
+    Public WithEvents TAB_TransientData_FirstTransient As RENVEVIATabPage
     Public WithEvents FRM_TransientTab_FirstTransient As Windows.Forms.Panel
     Friend WithEvents BTN_EditTransGrid_FirstTransient As AFTButtonSplit
     Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_TransientData_SecondTransient As AFTTabPage
+    Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
     Friend WithEvents BTN_EditTransGrid_SecondTransient As AFTButtonSplit
     Public WithEvents CHK_RepeatTransient_SecondTransient As CheckBox

@@ -79,7 +79,7 @@ Partial Friend Class HeatExchanger_Form
             End Select
 
             If IsHeatTransferModeled() Then
-                Call Me.CMB_HeatExchangerType.AFTListSetSelectedItem(.HexType, True)
+                Call Me.CMB_HeatExchangerType.RENVEVIAListSetSelectedItem(.HexType, True)
                 'thermal units cannot be loaded into the combo box until the combo box lists are populated
                 Select Case .HexType
                     Case HexEnum.hxNone
@@ -102,7 +102,7 @@ Partial Friend Class HeatExchanger_Form
                             Me.CHK_HeatTransferSecondary.CheckState = System.Windows.Forms.CheckState.Checked
                             Num = JctIndexFromTag(.LinkThermalToHexNumber)
                             If Num > 0 Then
-                                Me.CMB_HeatTransferSecondary.SelectedIndex = Me.CMB_HeatTransferSecondary.AFTListGetIndex(CInt(ToStr(Num)))
+                                Me.CMB_HeatTransferSecondary.SelectedIndex = Me.CMB_HeatTransferSecondary.RENVEVIAListGetIndex(CInt(ToStr(Num)))
                             Else
                                 Me.CHK_HeatTransferSecondary.CheckState = System.Windows.Forms.CheckState.Unchecked
                             End If
@@ -174,7 +174,7 @@ Partial Friend Class HeatExchanger_Form
                 End Select
                 TXT_DesignFactorHeatTransfer.Text = ToStr(.DesignFactorHeatTransfer)
             End If
-            Me.CMB_BaseAreaType.SelectedIndex = Me.CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
+            Me.CMB_BaseAreaType.SelectedIndex = Me.CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
             ' A user base area is shown only for type 2 or above, and only when its units are set
             ' and found in the combo.
             If .BaseAreaType >= 2 Then
@@ -312,11 +312,11 @@ Partial Friend Class HeatExchanger_Form
             ' elsewhere matches by HexType rather than by position.
             For i = 0 To HexEnum.hxVariableTemperature
                 If HeatExchTypeUsed(i) = True Then
-                    .AFTListAdd(HeatExchTypeText(i), i)
+                    .RENVEVIAListAdd(HeatExchTypeText(i), i)
                 End If
             Next i
             .BindEnd() 'bind data source back on and reset the displayed value
-            .SelectedIndex = .AFTListGetIndex(HexEnum.hxNone)
+            .SelectedIndex = .RENVEVIAListGetIndex(HexEnum.hxNone)
         End With
 
     End Sub
@@ -374,7 +374,7 @@ Partial Friend Class HeatExchanger_Form
         If Index2 > 0 Then
             ' The parent entry goes at the top with Index2 as its data. Clearing the selection
             ' keeps the insert from picking it.
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", Index2)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", Index2)
             Me.CMB_SameAs.SelectedIndex = -1
         End If
 

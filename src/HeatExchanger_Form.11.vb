@@ -299,7 +299,7 @@ Partial Friend Class HeatExchanger_Form
             ' Alerts are cleared and rebuilt from the checked items, so unchecked ones are
             ' dropped.
             .ClearAllDesignAlerts()
-            For Each AlertItem As RENVEVIAListItem In LST_DesignAlerts.CheckedItems
+            For Each AlertItem As AFTListItem In LST_DesignAlerts.CheckedItems
                 .AddDesignAlert(AlertItem.Value, 2, ComponentData.objtypesEnum.objtypeJct)
             Next
         End With

@@ -405,7 +405,7 @@ Partial Friend Class HeatExchanger_Form
 
         If e.Index < 0 Then Exit Sub
 
-        setID = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        setID = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
 
         ' NewValue is the state the item is about to take; at ItemCheck time the list still
         ' reports the old state.

@@ -135,7 +135,7 @@ Partial Friend Class HeatExchanger_Form
             If (Idx = 0 And MyJHeatExch.AbsoluteTime >= 1) Or (Idx = 1 And MyJHeatExch.AbsoluteTime >= 2) Then
                 Select Case Idx
                     Case 0
-                        MyJHeatExch.EventParameter(Idx) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
+                        MyJHeatExch.EventParameter(Idx) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
                         ' For parameter 31 the operator is taken from the multi-condition
                         ' control's current ID with its first character dropped. The ID must be at
                         ' least one character long, or Substring throws. The value units and the
@@ -148,7 +148,7 @@ Partial Friend Class HeatExchanger_Form
                             MyJHeatExch.EventSecondLocation(Idx) = -1
                             MyJHeatExch.EventSecondObject(Idx) = -1
                         Else
-                            MyJHeatExch.EventOperator(Idx) = CMB_EventOperator_FirstEvent.AFTListSelectedValue
+                            MyJHeatExch.EventOperator(Idx) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
                             ' An empty value box stores 0 with units "None" instead of attempting
                             ' a conversion.
                             If Not String.IsNullOrEmpty(TXT_EventValue_FirstEvent.Text) Then
@@ -161,16 +161,16 @@ Partial Friend Class HeatExchanger_Form
                             ' A combo with no selection (SelectedIndex -1) leaves the stored
                             ' location or object unchanged instead of clearing it.
                             If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then MyJHeatExch.EventFirstLocation(Idx) =
-                            CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
+                            CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
                             If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then MyJHeatExch.EventFirstObject(Idx) =
-                            CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
+                            CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
                             If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then MyJHeatExch.EventSecondLocation(Idx) =
-                            CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
+                            CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
                             If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then MyJHeatExch.EventSecondObject(Idx) =
-                            CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
+                            CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
                         End If
                     Case 1
-                        MyJHeatExch.EventParameter(Idx) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
+                        MyJHeatExch.EventParameter(Idx) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
                         ' Same handling as the first event, but it reads the second event's
                         ' controls.
                         If MyJHeatExch.EventParameter(Idx) = 31 Then
@@ -181,7 +181,7 @@ Partial Friend Class HeatExchanger_Form
                             MyJHeatExch.EventSecondLocation(Idx) = -1
                             MyJHeatExch.EventSecondObject(Idx) = -1
                         Else
-                            MyJHeatExch.EventOperator(Idx) = CMB_EventOperator_SecondEvent.AFTListSelectedValue
+                            MyJHeatExch.EventOperator(Idx) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
                             If Not String.IsNullOrEmpty(TXT_EventValue_SecondEvent.Text) Then
                                 MyJHeatExch.EventValue(Idx) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
                                 MyJHeatExch.EventValueUnits(Idx) = CMB_EventValueUnits_SecondEvent.Text.Trim
@@ -190,13 +190,13 @@ Partial Friend Class HeatExchanger_Form
                                 MyJHeatExch.EventValueUnits(Idx) = "None"
                             End If
                             If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then MyJHeatExch.EventFirstLocation(Idx) =
-                            CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
+                            CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
                             If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then MyJHeatExch.EventFirstObject(Idx) =
-                            CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
+                            CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
                             If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then MyJHeatExch.EventSecondLocation(Idx) =
-                            CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
+                            CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
                             If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then MyJHeatExch.EventSecondObject(Idx) =
-                            CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
+                            CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
                         End If
                 End Select
             End If
@@ -327,14 +327,14 @@ Partial Friend Class HeatExchanger_Form
         With CMB_EventParameter_FirstEvent
             ' SelectedIndex is -1 when the combo is cleared, and no fields are loaded then.
             If .SelectedIndex >= 0 Then
-                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.AFTListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
+                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
             End If
         End With
     End Sub
 
     Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
         With CMB_EventParameter_SecondEvent
-            If .SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_SecondEvent.AFTListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
+            If .SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
         End With
     End Sub
 

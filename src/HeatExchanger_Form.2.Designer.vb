@@ -2,7 +2,7 @@ Partial Class HeatExchanger_Form
     Inherits System.Windows.Forms.Form
 
     Public WithEvents TXT_Thermal_HeatFlowIn As System.Windows.Forms.TextBox
-    Public WithEvents CMB_HeatExchangerType As AFTComboBox
+    Public WithEvents CMB_HeatExchangerType As RENVEVIAComboBox
     Public WithEvents LBL_SecondArea As System.Windows.Forms.Label
     Public WithEvents LBL_HeatRate As System.Windows.Forms.Label
     Public WithEvents LBL_ControlTemp As System.Windows.Forms.Label
@@ -13,13 +13,13 @@ Partial Class HeatExchanger_Form
     Public WithEvents BTN_HeatRateUpdateGraph As System.Windows.Forms.Button
     Public WithEvents TXT_HeatRateMaxAxisValue As System.Windows.Forms.TextBox
     Public WithEvents LBL_HeatRateMaxAxis As System.Windows.Forms.Label
-    Public WithEvents TAB_HeatRateCurve_Graph As AFTTabPage
+    Public WithEvents TAB_HeatRateCurve_Graph As RENVEVIATabPage
     Public WithEvents IMG_HeatRateEquation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_HeatRateConstants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_HeatRateCurve_ParametersAndConstants As AFTTabPage
-    Public WithEvents TAB_HeatRateCurve As AFTTab
+    Public WithEvents TAB_HeatRateCurve_ParametersAndConstants As RENVEVIATabPage
+    Public WithEvents TAB_HeatRateCurve As RENVEVIATab
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_ThermalData As AFTTabPage
+    Public WithEvents TAB_ThermalData As RENVEVIATabPage
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
@@ -41,14 +41,14 @@ Partial Class HeatExchanger_Form
     Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents CMB_IconSize As RENVEVIAComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As AFTTabPage
-    Public WithEvents LST_CostsInfo As AFTListBox
+    Public WithEvents TAB_Optional As RENVEVIATabPage
+    Public WithEvents LST_CostsInfo As RENVEVIAListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton

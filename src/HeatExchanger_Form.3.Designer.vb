@@ -5,16 +5,16 @@ Partial Class HeatExchanger_Form
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As AFTTabPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As AFTTabPage
-    Public WithEvents LST_Undefined As AFTListBox
+    Public WithEvents TAB_Notes As RENVEVIATabPage
+    Public WithEvents LST_Undefined As RENVEVIAListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As AFTTabPage
-    Public WithEvents TAB_Specs As AFTTab
+    Public WithEvents TAB_Status As RENVEVIATabPage
+    Public WithEvents TAB_Specs As RENVEVIATab
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label

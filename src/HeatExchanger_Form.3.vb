@@ -120,12 +120,6 @@ Partial Friend Class HeatExchanger_Form
 		End Get
 	End Property
 
-	Public ReadOnly Property cFormJctObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
-		Get
-			cFormJctObj = FormJctObj
-		End Get
-	End Property
-
 	Public ReadOnly Property cGRD_Constants() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Implements iSpecWinCurveData.cGRD_Constants
 		Get
 			cGRD_Constants = GRD_Constants
@@ -153,18 +147,6 @@ Partial Friend Class HeatExchanger_Form
 		End Get
 		Set(ByVal Value As Label)
 			LBL_OptionalColor = Value
-		End Set
-	End Property
-
-	''' <summary>
-	''' This is private, so it can be reached only through iSpecWinOptimization.
-	''' </summary>
-	Private Property cLBL_ConnectedPipe_Upstream() As Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
-		Get
-			cLBL_ConnectedPipe_Upstream = LBL_ConnectedPipe_Upstream
-		End Get
-		Set(ByVal Value As Label)
-			LBL_ConnectedPipe_Upstream = Value
 		End Set
 	End Property
 
@@ -299,11 +281,11 @@ Partial Friend Class HeatExchanger_Form
 		End If
 		
 		TAB_Specs.SelectedIndex = 0
-		TAB_Event_FirstEvent.Image = My.Resources.renvevia16_Flag_Blue
-		TAB_Event_SecondEvent.Image = My.Resources.renvevia16_Flag_Green
+		TAB_Event_FirstEvent.Image = My.Resources.aft16_Flag_Blue
+		TAB_Event_SecondEvent.Image = My.Resources.aft16_Flag_Green
 		
-		TAB_TransientData_FirstTransient.Image = My.Resources.renvevia16_Flag_Blue
-		TAB_TransientData_SecondTransient.Image = My.Resources.renvevia16_Flag_Green
+		TAB_TransientData_FirstTransient.Image = My.Resources.aft16_Flag_Blue
+		TAB_TransientData_SecondTransient.Image = My.Resources.aft16_Flag_Green
 		
 	End Sub
 	

@@ -193,15 +193,15 @@ Err_:
             Me.CMB_InnerDiameterUnits.BindStart()
             Call Load_User_PipeSizes()
             ListIndex = 0
-            If Me.CMB_Size.AFTList.Count > 0 Then
+            If Me.CMB_Size.RENVEVIAList.Count > 0 Then
                 ' Selecting the first size fires CMB_Size_SelectedIndexChanged, which loads the
                 ' type list and selects a type.
-                Me.CMB_Size.SelectedIndex = Me.CMB_Size.AFTListGetIndex(1)
+                Me.CMB_Size.SelectedIndex = Me.CMB_Size.RENVEVIAListGetIndex(1)
             Else
                 ListIndex = -1
             End If
 
-            If Me.CMB_Type.AFTList.Count > 0 Then
+            If Me.CMB_Type.RENVEVIAList.Count > 0 Then
                 ' The type handler is called directly so the inner diameter is filled in even when
                 ' selecting the first size did not fire a new type selection.
                 CMB_Type_SelectedIndexChanged(CMB_Type, New System.EventArgs())
@@ -252,7 +252,7 @@ Err_:
             For i = 1 To obj.NumSizes
                 ' Each item's value is the 1-based size index, which Load_User_PipeTypes and the
                 ' type handler use to look up PipeMaterialList.
-                Me.CMB_Size.AFTListAdd(obj.PipeSize(i).Name, i)
+                Me.CMB_Size.RENVEVIAListAdd(obj.PipeSize(i).Name, i)
             Next
             obj = Nothing
         End If
@@ -283,14 +283,14 @@ Err_:
         If iMaterial > 0 And iSize > 0 Then
             obj = ComponentData.PipeMaterialList.Item(iMaterial).PipeSize(iSize)
             For i = 1 To obj.NumTypes
-                Me.CMB_Type.AFTListAdd(obj.PipeType(i).Name, i)
+                Me.CMB_Type.RENVEVIAListAdd(obj.PipeType(i).Name, i)
             Next
             obj = Nothing
         End If
 
         Call Me.CMB_Type.BindEnd()
 
-        If Me.CMB_Type.AFTList.Count = 0 Then
+        If Me.CMB_Type.RENVEVIAList.Count = 0 Then
             sMsg = "Could not find specified custom pipe material size and type in user data file."
             Call ShowMessage(sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
         End If
@@ -320,7 +320,7 @@ Err_:
 
         Me.CMB_Type.BindEnd()
 
-        Call Me.CMB_Type.AFTListSetSelectedItem(s, True)
+        Call Me.CMB_Type.RENVEVIAListSetSelectedItem(s, True)
         i = Find_ComboBox_ListIndex(CMB_Type, s, False, False)
 
         'Default to schedule STD for ANSI Carbon Steel Pipe
@@ -329,7 +329,7 @@ Err_:
         ' Falls back to the first type in the list when neither the previous type nor STD is
         ' found.
         If i < 0 Then i = 0
-        Me.CMB_Type.SelectedItem = CMB_Type.AFTList.Item(i)
+        Me.CMB_Type.SelectedItem = CMB_Type.RENVEVIAList.Item(i)
 
         Exit Sub
 Err_:

@@ -87,7 +87,7 @@ Partial Friend Class HeatExchanger_Form
                 DisplaySpecWinHeatRateCurveData(3)
 
             Case GlobalDeclarations.GridDataType.gridDataTypePowerUnits
-                UnitStr = GetAFTInternalUnit(25, GRD_HeatRateConstants.Text)
+                UnitStr = GetRENVEVIAInternalUnit(25, GRD_HeatRateConstants.Text)
 
                 FormJctObj.SpecificJunctionType.HeatRateCurveUnits = UnitStr
                 DisplaySpecWinHeatRateCurveData(2)
@@ -260,7 +260,7 @@ Partial Friend Class HeatExchanger_Form
 		With LST_Undefined
 			' Any selection is cleared at once, so the list only displays items. An empty list is
 			' left untouched.
-			If .AFTList.Count > 0 Then .SelectedIndex = -1
+			If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
 		End With
 	End Sub
 	

@@ -94,7 +94,7 @@ Partial Friend Class HeatExchanger_Form
         ' Data sets are numbered from 1, and each index is stored as the item's value. With zero
         ' data sets the list is left empty and the default index is still applied.
         For Index = 1 To NumDataSet
-            CMB_FrictionDatabase.AFTListAdd(SchdObj.FrictionDescription(Index), Index)
+            CMB_FrictionDatabase.RENVEVIAListAdd(SchdObj.FrictionDescription(Index), Index)
         Next Index
 
         TempBool = Change_ComboBox_ListIndex(CMB_FrictionDatabase, SchdObj.FrictionDataSetDefault, False, False, False)

@@ -7,17 +7,17 @@ Partial Class HeatExchanger_Form
     Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GRA_Curve As AFTGraph
-    Friend WithEvents GRA_HeatRateCurve As AFTGraph
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
+    Friend WithEvents GRA_HeatRateCurve As RENVEVIAGraph
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
-    Friend WithEvents TAB_DesignAlerts As AFT.AFTTabPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents BTN_DAInvert As System.Windows.Forms.Button
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As AFT.AFTCheckedListBox
+    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
@@ -28,7 +28,7 @@ Partial Class HeatExchanger_Form
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
     Friend WithEvents PNL_ThermalInputsNonxStream As System.Windows.Forms.Panel
-    Friend WithEvents TAB_Transient As AFT.AFTTabPage
+    Friend WithEvents TAB_Transient As RENVEVIATabPage
     Public WithEvents Panel6 As System.Windows.Forms.Panel
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
@@ -38,25 +38,25 @@ Partial Class HeatExchanger_Form
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
-    Public WithEvents TAB_Event As AFTTab
-    Public WithEvents TAB_Event_FirstEvent As AFT.AFTTabPage
+    Public WithEvents TAB_Event As RENVEVIATab
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
-    Public WithEvents TAB_Event_SecondEvent As AFT.AFTTabPage
+    Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
 End Class

@@ -63,7 +63,7 @@ Partial Friend Class HeatExchanger_Form
                     TXT_Loss.BackColor = InValid
                 End If
 
-                baseAreaIdx = CMB_BaseAreaType.AFTListSelectedValue()
+                baseAreaIdx = CMB_BaseAreaType.RENVEVIAListSelectedValue()
                 If baseAreaIdx = BaseAreaType.UserSpecified Or baseAreaIdx = BaseAreaType.UserSpecifiedPerTube Then TXT_UserBaseArea.BackColor = InValid
                 ' The first event value is needed for any start transient choice. The second is
                 ' needed only for the two dual options.
@@ -373,7 +373,7 @@ Partial Friend Class HeatExchanger_Form
                         CustomUnits = GetCustomDisplayUnit(UnitType.ePipeDiameter, .TubeIDUnits)
                         something = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, .TubeIDUnits, False, False, False)
                         If Not something Then
-                            CMB_InnerDiameterUnits.AFTListAdd(CustomUnits, .TubeIDUnits, -1)
+                            CMB_InnerDiameterUnits.RENVEVIAListAdd(CustomUnits, .TubeIDUnits, -1)
                             something = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, .TubeIDUnits, False, False, False)
                         End If
                         TXT_InnerDiameter.Text = ToSTR(.TubeID)
@@ -393,12 +393,12 @@ Partial Friend Class HeatExchanger_Form
             '****************************
             '* Load Pipe MAterial Types *
             '****************************
-            Index_MatTypeGrps = CMB_Material.AFTListSelectedValue()
+            Index_MatTypeGrps = CMB_Material.RENVEVIAListSelectedValue()
 
             ' -1 marks that no size or type is selected.
-            If CMB_Size.SelectedItem Is Nothing Then Index_Size = -1 Else Index_Size = CMB_Size.AFTListSelectedValue()
+            If CMB_Size.SelectedItem Is Nothing Then Index_Size = -1 Else Index_Size = CMB_Size.RENVEVIAListSelectedValue()
 
-            If CMB_Type.SelectedItem Is Nothing Then Type_Index = -1 Else Type_Index = CMB_Type.AFTListSelectedValue()
+            If CMB_Type.SelectedItem Is Nothing Then Type_Index = -1 Else Type_Index = CMB_Type.RENVEVIAListSelectedValue()
 
             'Clear Friction Options
             ClearOptions(Me.FRM_FrictionDatabase)
@@ -459,7 +459,7 @@ Partial Friend Class HeatExchanger_Form
             If Not BadLoad Then
 
                 'Index into friction type class = closest to file (according to Load_Friction_Units)
-                CMB_FrictionType.SelectedIndex = CMB_FrictionType.AFTListGetIndex(.RoughnessType)
+                CMB_FrictionType.SelectedIndex = CMB_FrictionType.RENVEVIAListGetIndex(.RoughnessType)
 
                 'Frictions that do not require a value are cleared here.
                 TXT_Friction.Text = ""

@@ -13,10 +13,10 @@ Partial Class HeatExchanger_Form
     Public WithEvents LBL_Percent As System.Windows.Forms.Label
     Public WithEvents FRM_TubeMaterial As System.Windows.Forms.GroupBox
     Public WithEvents OPT_FrictionDatabase_Unspecified As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_FrictionDatabase As AFTComboBox
+    Public WithEvents CMB_FrictionDatabase As RENVEVIAComboBox
     Public WithEvents OPT_FrictionDatabase_Database As System.Windows.Forms.RadioButton
     Public WithEvents FRM_FrictionDatabase As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_FrictionType As AFTComboBox
+    Public WithEvents CMB_FrictionType As RENVEVIAComboBox
     Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
     Public WithEvents CMB_FrictionUnits As SelteVel
     Public WithEvents BTN_LoadDefaultFrictionDataSet As System.Windows.Forms.Button
@@ -29,20 +29,20 @@ Partial Class HeatExchanger_Form
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_LossMultipliers As AFTTabPage
+    Public WithEvents TAB_Curve_LossMultipliers As RENVEVIATabPage
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
-    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
-    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
-    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
+    Public WithEvents TAB_Curve As RENVEVIATab
     Public WithEvents LBL_Loss As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossModel As AFTTabPage
+    Public WithEvents TAB_LossModel As RENVEVIATabPage
     Public WithEvents CHK_HeatTransferSecondary As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_HeatTransferSecondary As AFTComboBox
+    Public WithEvents CMB_HeatTransferSecondary As RENVEVIAComboBox
     Public WithEvents TXT_Thermal_ControlledOutletTemperature As System.Windows.Forms.TextBox
     Public WithEvents CMB_ThermalUnits_ControlledOutletTemperature As SelteVel
     Public WithEvents CMB_ThermalUnits_HeatTransferArea As SelteVel

@@ -118,7 +118,7 @@ Partial Module ImpulseImport
             .MaterialType = ValStr
 
             'To handle OLD pre FM-268 and pre FM-75 0.301 pipe material data
-            Call ConvertOldAFTMaterial(.Material, .Size, .MaterialType)
+            Call ConvertOldRENVEVIAMaterial(.Material, .Size, .MaterialType)
 
             GetSingleData(DataString, IPos, SepType, RValue, ErrFlag)
             .Losses = RValue

@@ -25,9 +25,9 @@ Imports GlobalDeclarations.CostTypes
 Imports GlobalDeclarations.MathOpTypeTypes
 Imports GlobalDeclarations.MinorLossTypes
 Imports GlobalDeclarations.WaveTypeTypes
-Imports GlobalDeclarations.sepTypeEnum
+Imports CodeBase.GlobalDeclarations.sepTypeEnum
 Imports GlobalDeclarations.GeneralTypes
-Imports GlobalDeclarations.datasourceEnum
+Imports CodeBase.GlobalDeclarations.datasourceEnum
 Imports GlobalDeclarations.PipeFieldTypes
 Imports GlobalDeclarations.JunctionFieldTypes
 Imports GlobalDeclarations.JctTypeDataFieldTypes

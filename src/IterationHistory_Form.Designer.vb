@@ -40,7 +40,7 @@ Partial Class IterationHistory_Form
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_Close.Image = My.Resources.Resources.aft16_close
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(458, 537)
         Me.BTN_Close.Name = "BTN_Close"

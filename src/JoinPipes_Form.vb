@@ -2,7 +2,7 @@ Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraGrid.Views.Grid
-Imports JoinPipes
+Imports CodeBase.JoinPipes
 
 Friend Class JoinPipes_Form
 

@@ -4,7 +4,6 @@ Partial Friend Class Spray_Form
 
     Private AFTComboBoxesInitialized As Boolean = False
     Private AFTListBoxesInitialized As Boolean = False
-    Private IsLoadingUnits As Boolean = False
     ''' <summary>
     ''' VB array bounds are inclusive, so (4) gives five entries, indices 0 through 4.
     ''' </summary>
@@ -64,14 +63,14 @@ Partial Friend Class Spray_Form
     End Sub
 
     Public WithEvents TIM_ButtonFlash As Timer
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_OK As Button
     Public WithEvents BTN_Cancel As Button
     Public WithEvents BTN_Help As Button
     Public WithEvents TXT_JctNumber As TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents CMB_ElevationUnits As SelteVel
     Public WithEvents TXT_Elevation As TextBox
     Public WithEvents FRM_Elevation As GroupBox
@@ -98,5 +97,5 @@ Partial Friend Class Spray_Form
     Public WithEvents LBL_MaxAxis As Label
     Public WithEvents BTN_UpdateGraph As Button
     Public WithEvents TXT_MaxAxisValue As TextBox
-    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
 End Class

@@ -181,7 +181,7 @@ Partial Friend Class JunctionCommon
 
     End Sub
 
-    Public Sub ShowSpecWindowStatus(ByRef LocalListBox As AFTListBox)
+    Public Sub ShowSpecWindowStatus(ByRef LocalListBox As RENVEVIAListBox)
         Dim ItemStr As String
         Dim ItemNum As Integer
         Dim i As Integer
@@ -230,10 +230,10 @@ Partial Friend Class JunctionCommon
             ' The heading in slot 0 is listed only when nothing is undefined. Otherwise only the
             ' numbered items appear, for example " 3)   name".
             If j = 0 Then
-                .AFTListAdd("   " & UndefinedItem(0).Trim, -1)
+                .RENVEVIAListAdd("   " & UndefinedItem(0).Trim, -1)
             Else
                 For i = 1 To j
-                    .AFTListAdd(Format(i, " #0") & ")   " & UndefinedItem(i).Trim, -1)
+                    .RENVEVIAListAdd(Format(i, " #0") & ")   " & UndefinedItem(i).Trim, -1)
                 Next i
             End If
             .BindEnd()

@@ -19,7 +19,7 @@ Partial Friend Class JunctionCommon
 #Region "Perf Options Module-Level Variables"
 
 	'*************************
-    Public Sub FillMDSelection(ByRef LocalList As RENVEVIA.RENVEVIACheckedListBox, ByRef LocalJctType As Integer, ByRef TypeSpecificStart As Integer, ByRef TypeSpecificEnd As Integer)
+    Public Sub FillMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef LocalJctType As Integer, ByRef TypeSpecificStart As Integer, ByRef TypeSpecificEnd As Integer)
         'Fills and selects the available MD parameters for the given junction type in the multiple edit form.
         'The junction type may come in as 0, in which case all MD parameters appear in the list,
         'with the name of the parameter displayed in brackets if it doesn't apply to every

@@ -10,28 +10,8 @@ Imports System.Runtime.CompilerServices
 
 Partial Class JunctionCommon
 
-    Public JctType As Integer
-
-    Dim mvarName As String
-    Private mvarPipeNumber() As Integer
-    Dim mvarElevation As Single
-    Dim mvarElevationOut As Single
-    Dim mvarElevationUnits As String
-    Public SecondElevationUsed As Integer    'This tracks components that use two elevations
-    Public DesignFactor As Single
-    Dim mvarSpecialCondition As Integer
-    Public ShowNameNum As Integer
-    Dim mvarNumCostMults As Integer
-    Dim mvarCostMultUnits As String
-    Dim mvarCostMultType() As optobjCostTypeEnum
-    Dim mvarNumMaxCostGps As Integer
-    Public ServiceUnits As String
-    Public ServiceStart As Single
-    Public ServiceEnd As Single
     '-------------------------------------------------------------------------------------------
     'This variable keeps tracked of the pipes attached to a junction
-    Dim mvarPipeIndex() As Integer   ' * new version (replaces "mvarPipeNumber()" holds the Pipes() array index number (for speed)
-    Dim mvarInternalType As Object
 
     Public Function TransientDataExists() As Boolean
 

@@ -309,7 +309,7 @@ Module JunctionMorph_Mod
                 Next
 
                 'Get the new morph JunctionType from the combobox selection
-                NewJctType = CType(ChkListForm.CMB_ToType.AFTListSelectedValue, JunctionTypeEnum)
+                NewJctType = CType(ChkListForm.CMB_ToType.RENVEVIAListSelectedValue, JunctionTypeEnum)
 
             Else
                 ' Cancelling leaves the model untouched.

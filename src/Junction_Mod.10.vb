@@ -271,7 +271,7 @@ Partial Module Junction_Mod
     ''' whatever text they had, but the default style is still applied and the update button is
     ''' still disabled.
     ''' </summary>
-    Friend Sub DisplayCurveAFTGraph(ByRef SpecForm As Junction_Mod.iSpecWinCurveData, ByRef LocalJctObj As JunctionCommon, ByVal GR As AFTGraph, ByVal PressureUnits As String, ByVal PressureType As Integer, ByVal FlowType As Integer, ByVal FlowUnits As String, ByVal curvetype As Integer, ByVal DataExists As Boolean,
+    Friend Sub DisplayCurveAFTGraph(ByRef SpecForm As Junction_Mod.iSpecWinCurveData, ByRef LocalJctObj As JunctionCommon, ByVal GR As RENVEVIAGraph, ByVal PressureUnits As String, ByVal PressureType As Integer, ByVal FlowType As Integer, ByVal FlowUnits As String, ByVal curvetype As Integer, ByVal DataExists As Boolean,
                                       ByVal NumConstants As Integer, ByVal LocalConstants() As Single, ByVal LocalRawDataObj As RawDataSet, ByVal MaxGraphX As Single)
         'Inputs are:  Flow Type, Curve Type, Max X Value, Number of Constants, Constants, and Raw Data Set
 
@@ -365,7 +365,7 @@ Partial Module Junction_Mod
     ''' Both overloads return at once and leave ErrorsExist and the other arguments as passed in.
     ''' They differ only in the combo box type.
     ''' </summary>
-    Public Sub ChkSpecWinPress(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As AFTComboBox, ByRef Description As String, ByRef ErrorsExist As Boolean, Optional ByRef ZeroPressureAllowed As Boolean = True)
+    Public Sub ChkSpecWinPress(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As RENVEVIAComboBox, ByRef Description As String, ByRef ErrorsExist As Boolean, Optional ByRef ZeroPressureAllowed As Boolean = True)
         'Do nothing!
     End Sub
     Public Sub ChkSpecWinPress(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As SelteVel, ByRef Description As String, ByRef ErrorsExist As Boolean, Optional ByRef ZeroPressureAllowed As Boolean = True)

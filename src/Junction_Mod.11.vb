@@ -26,19 +26,19 @@ Partial Module Junction_Mod
                 If String.IsNullOrEmpty(CustomDisplayUnit) Then
                     GetConstantGridFlowUnits_AFTInternal = ParameterData.PreferredUnits(UnitsDataIndices.VolumetricFlow)
                 Else
-                    GetConstantGridFlowUnits_AFTInternal = Units_Mod.GetAFTInternalUnit(UnitsDataIndices.VolumetricFlow, CustomDisplayUnit)
+                    GetConstantGridFlowUnits_AFTInternal = Units_Mod.GetRENVEVIAInternalUnit(UnitsDataIndices.VolumetricFlow, CustomDisplayUnit)
                 End If
             Case FlowTypeEnum.TYPE_MASSFLOW
                 If String.IsNullOrEmpty(CustomDisplayUnit) Then
                     GetConstantGridFlowUnits_AFTInternal = ParameterData.PreferredUnits(UnitsDataIndices.MassFlow)
                 Else
-                    GetConstantGridFlowUnits_AFTInternal = Units_Mod.GetAFTInternalUnit(UnitsDataIndices.MassFlow, CustomDisplayUnit)
+                    GetConstantGridFlowUnits_AFTInternal = Units_Mod.GetRENVEVIAInternalUnit(UnitsDataIndices.MassFlow, CustomDisplayUnit)
                 End If
             Case FlowTypeEnum.TYPE_VELOCITY
                 If String.IsNullOrEmpty(CustomDisplayUnit) Then
                     GetConstantGridFlowUnits_AFTInternal = ParameterData.PreferredUnits(UnitsDataIndices.Velocity)
                 Else
-                    GetConstantGridFlowUnits_AFTInternal = Units_Mod.GetAFTInternalUnit(UnitsDataIndices.Velocity, CustomDisplayUnit)
+                    GetConstantGridFlowUnits_AFTInternal = Units_Mod.GetRENVEVIAInternalUnit(UnitsDataIndices.Velocity, CustomDisplayUnit)
                 End If
 
             Case FlowTypeEnum.TYPE_REYNOLDS
@@ -79,21 +79,21 @@ Partial Module Junction_Mod
                 If String.IsNullOrEmpty(CustomDisplayUnit) Then
                     GetConstantGridPressureUnits_AFTInternal = ParameterData.PreferredUnits(UnitsDataIndices.Length)
                 Else
-                    GetConstantGridPressureUnits_AFTInternal = Units_Mod.GetAFTInternalUnit(UnitsDataIndices.Length, CustomDisplayUnit)
+                    GetConstantGridPressureUnits_AFTInternal = Units_Mod.GetRENVEVIAInternalUnit(UnitsDataIndices.Length, CustomDisplayUnit)
                 End If
             Case PressureTypeEnum.TYPE_PRESSURE
                 If PressureDifferential Then
                     If String.IsNullOrEmpty(CustomDisplayUnit) Then
                         GetConstantGridPressureUnits_AFTInternal = ParameterData.PreferredUnits(UnitsDataIndices.PressureDifferential)
                     Else
-                        GetConstantGridPressureUnits_AFTInternal = Units_Mod.GetAFTInternalUnit(UnitsDataIndices.PressureDifferential, CustomDisplayUnit)
+                        GetConstantGridPressureUnits_AFTInternal = Units_Mod.GetRENVEVIAInternalUnit(UnitsDataIndices.PressureDifferential, CustomDisplayUnit)
                     End If
 
                 Else
                     If String.IsNullOrEmpty(CustomDisplayUnit) Then
                         GetConstantGridPressureUnits_AFTInternal = ParameterData.PreferredUnits(UnitsDataIndices.Pressure)
                     Else
-                        GetConstantGridPressureUnits_AFTInternal = Units_Mod.GetAFTInternalUnit(UnitsDataIndices.Pressure, CustomDisplayUnit)
+                        GetConstantGridPressureUnits_AFTInternal = Units_Mod.GetRENVEVIAInternalUnit(UnitsDataIndices.Pressure, CustomDisplayUnit)
                     End If
                 End If
             Case Else
@@ -165,7 +165,7 @@ Partial Module Junction_Mod
             ' the same pipe tag.
             PipeIndex1 = PipeIndexFromTag(Math.Abs(PipeNumber1))
             PipeIndex2 = PipeIndexFromTag(Math.Abs(PipeNumber2))
-            BaseAreaIndex = SourceForm.cCMB_BaseAreaType.AFTListSelectedValue
+            BaseAreaIndex = SourceForm.cCMB_BaseAreaType.RENVEVIAListSelectedValue
             cj = Nothing
         Else
             PipeNumber1 = Junction.PipeNumber(1)
@@ -286,7 +286,7 @@ Partial Module Junction_Mod
         Dim JCT_BaseArea As Single
 
         BaseAreaRatio = 1 'flag to specify error and don't set
-        Select Case SpecForm.cCMB_BaseAreaType.AFTListSelectedValue
+        Select Case SpecForm.cCMB_BaseAreaType.RENVEVIAListSelectedValue
 
             Case BaseAreaSpecificTypeConstants.UseSpecificArea ' 0 - derived specific cross-sectional area
                 'BaseFlowArea / ConvertedFlowArea - so the ratio is = 1

@@ -337,7 +337,7 @@ Partial Module Junction_Mod
 
     End Function
 
-    Friend Function GetBleedPumpCurves(ByVal Instruction As RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_PumpvSystem) As List(Of List(Of PointF))
+    Friend Function GetBleedPumpCurves(ByVal Instruction As AFTGraphFunctions.AFTGraphInstruction_PumpvSystem) As List(Of List(Of PointF))
 
         'RETURNS list containing 4 lists at the moment. However, it may be expanded to full bleed system curves
         '   in the future, in which case the software may be upgraded to bypass flow and otherwise use the BP-results
@@ -346,7 +346,7 @@ Partial Module Junction_Mod
         '   item(1) is the discharge curve
         '   item(2) is the stage curve (sum of the other two, plus the effective stage system curve if there is one)
         '   item(3) is the operating points, if any. For user-specified operating points for solving for bypass flow
-        Dim Instruction_PumpvSystem As RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_PumpvSystem = Instruction
+        Dim Instruction_PumpvSystem As AFTGraphFunctions.AFTGraphInstruction_PumpvSystem = Instruction
         Dim SuctionTag As Integer
         ' Only the first key the dictionary enumerates is taken as the suction tag. An empty
         ' dictionary leaves SuctionTag at 0.

@@ -324,9 +324,9 @@ Partial Module Junction_Mod
         ReadOnly Property cTXT_InitialTemperature As TextBox
         ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel
         ReadOnly Property cTXT_ElevationOut As TextBox
-        ReadOnly Property cCMB_IconSize As AFTComboBox
+        ReadOnly Property cCMB_IconSize As RENVEVIAComboBox
         ReadOnly Property cTXT_Notes As TextBox
-        ReadOnly Property cTab_Specs As AFTTabPage
+        ReadOnly Property cTab_Specs As RENVEVIATabPage
         ReadOnly Property cLBL_InitialTemperature As Label
         ReadOnly Property cCHK_DisplayNumber As CheckBox
         ReadOnly Property cCHK_DisplayName As CheckBox
@@ -351,12 +351,12 @@ Partial Module Junction_Mod
         ReadOnly Property cTXT_JctNumber As TextBox
         Property cCurrentJctIndex As Integer
 
-        ReadOnly Property cCMB_Name As AFTComboBox
+        ReadOnly Property cCMB_Name As RENVEVIAComboBox
         Property cFormUsage As specwinUsageEnum
         Property cRawDataFileName As String
-        ReadOnly Property cCMB_CustomList As AFTComboBox
+        ReadOnly Property cCMB_CustomList As RENVEVIAComboBox
 
-        ReadOnly Property cCMB_BaseAreaType As AFTComboBox
+        ReadOnly Property cCMB_BaseAreaType As RENVEVIAComboBox
         ReadOnly Property cTXT_UserBaseArea As TextBox
         ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel
         ReadOnly Property cTXT_BaseArea As TextBox
@@ -390,7 +390,7 @@ Partial Module Junction_Mod
     ''' This is implemented by forms that show a loss curve graph and a constants grid.
     ''' </summary>
     Friend Interface iSpecWinCurveData
-        ReadOnly Property cGRA_Curve As AFTGraph
+        ReadOnly Property cGRA_Curve As RENVEVIAGraph
         Property cTempRawDataObj As RawDataSet
         ReadOnly Property cFRM_LossModel As GroupBox
         ReadOnly Property cIMG_Equation As PictureBox

@@ -135,7 +135,7 @@ Partial Module Junction_Mod
                                 ' pass True in both of those positions.
                                 LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 0, False, 0, True, False, True, False)
                                 'Set the combo list
-                                If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                                If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                     ' The count check means SelectedIndex is set only when the
                                     ' junction list has at least one entry. An empty list is left
                                     ' with no selection. Every junction and pump combo in this
@@ -377,7 +377,7 @@ Partial Module Junction_Mod
                             ' "Pump:", using the same flag pattern as the single-junction cases.
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 17, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -394,7 +394,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 17, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -414,7 +414,7 @@ Partial Module Junction_Mod
                             ' position is looked up by passing 1 to AFTListGetIndex. If the lookup
                             ' returns a negative index, the next line selects the first entry
                             ' instead.
-                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.AFTListGetIndex(1)
+                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(1)
                             If .cCMB_EventOperator_FirstEvent.SelectedIndex < 0 Then .cCMB_EventOperator_FirstEvent.SelectedIndex = 0
 
                             'Now load the junctions based on whether it is a Check Valve - CheckValveType
@@ -423,7 +423,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 10, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -431,7 +431,7 @@ Partial Module Junction_Mod
                             .cLBL_Operator_SecondEvent.Visible = True
                             .cCMB_EventOperator_SecondEvent.Visible = True
                             LoadValveStatesinCombo(.cCMB_EventOperator_SecondEvent, False)
-                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.AFTListGetIndex(1)
+                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(1)
                             If .cCMB_EventOperator_SecondEvent.SelectedIndex < 0 Then .cCMB_EventOperator_SecondEvent.SelectedIndex = 0
                             'Now load the junctions based on whether it is a Check Valve - CheckValveType
                             .cLBL_EventFirstObject_SecondEvent.Text = "Junction:"
@@ -439,7 +439,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 10, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then _
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then _
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                     End Select
 
@@ -456,7 +456,7 @@ Partial Module Junction_Mod
                             ' The relief valve case looks up 0 rather than 1, so its default state
                             ' can differ from the check and control valve cases, which both look
                             ' up 1.
-                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.AFTListGetIndex(0)
+                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(0)
                             If .cCMB_EventOperator_FirstEvent.SelectedIndex < 0 Then .cCMB_EventOperator_FirstEvent.SelectedIndex = 0
                             'Now load the junctions
                             .cLBL_EventFirstObject_FirstEvent.Text = "Junction:"
@@ -464,14 +464,14 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 21, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then _
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then _
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                         Case 1
                             'In the form show the controls based on the type of event                
                             .cLBL_Operator_SecondEvent.Visible = True
                             .cCMB_EventOperator_SecondEvent.Visible = True
                             LoadValveStatesinCombo(.cCMB_EventOperator_SecondEvent, False)
-                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.AFTListGetIndex(0)
+                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(0)
                             If .cCMB_EventOperator_SecondEvent.SelectedIndex < 0 Then .cCMB_EventOperator_SecondEvent.SelectedIndex = 0
                             'Now load the junctions
                             .cLBL_EventFirstObject_SecondEvent.Text = "Junction:"
@@ -479,7 +479,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 21, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then _
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then _
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                     End Select
 
@@ -495,7 +495,7 @@ Partial Module Junction_Mod
                             ' Control valves load the valve-state list with True, while check and
                             ' relief valves pass False.
                             LoadValveStatesinCombo(.cCMB_EventOperator_FirstEvent, True)
-                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.AFTListGetIndex(1)
+                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(1)
                             If .cCMB_EventOperator_FirstEvent.SelectedIndex < 0 Then .cCMB_EventOperator_FirstEvent.SelectedIndex = 0
                             'Now load the junctions
                             .cLBL_EventFirstObject_FirstEvent.Text = "Junction:"
@@ -503,7 +503,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 9, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -511,7 +511,7 @@ Partial Module Junction_Mod
                             .cLBL_Operator_SecondEvent.Visible = True
                             .cCMB_EventOperator_SecondEvent.Visible = True
                             LoadValveStatesinCombo(.cCMB_EventOperator_SecondEvent, True)
-                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.AFTListGetIndex(1)
+                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(1)
                             If .cCMB_EventOperator_SecondEvent.SelectedIndex < 0 Then .cCMB_EventOperator_SecondEvent.SelectedIndex = 0
                             'Now load the junctions
                             .cLBL_EventFirstObject_SecondEvent.Text = "Junction:"
@@ -519,7 +519,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 9, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -545,7 +545,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 0, False, 0, True, True, True, True)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -563,7 +563,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 0, False, 0, True, True, True, True)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -588,7 +588,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 0, False, 0, True, True, True, True)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -606,7 +606,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 0, False, 0, True, True, True, True)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -740,7 +740,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 16, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -758,7 +758,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 16, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -786,7 +786,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 2, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -804,7 +804,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 2, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -827,7 +827,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 2, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -845,7 +845,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 2, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -868,7 +868,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_FirstEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 2, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -886,7 +886,7 @@ Partial Module Junction_Mod
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 2, False, 0, True, False, True, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -917,7 +917,7 @@ Partial Module Junction_Mod
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 8, False, 0, True, False, False, False)
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 27, False, 0, True, False, False, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -939,7 +939,7 @@ Partial Module Junction_Mod
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 8, False, 0, True, False, False, False)
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 27, False, 0, True, False, False, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -972,7 +972,7 @@ Partial Module Junction_Mod
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 10, False, 0, True, False, False, False)
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 21, False, 0, True, False, False, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -995,7 +995,7 @@ Partial Module Junction_Mod
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 10, False, 0, True, False, False, False)
                             LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 21, False, 0, True, False, False, False)
                             'Set the combo list
-                            If .cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0 Then
+                            If .cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0 Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select

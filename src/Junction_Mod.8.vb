@@ -83,7 +83,7 @@ Stop_Here:
         End If
     End Sub
     'loads user base area combo code based on a master list
-    Friend Sub LoadUserBaseAreaTypes(ByRef Combo1 As AFTComboBox, Optional ByRef DefaultBaseAreaType As Integer = BaseAreaSelectEnum.baseAreaUpPipe, Optional ByRef LoadReduced As Boolean = False)
+    Friend Sub LoadUserBaseAreaTypes(ByRef Combo1 As RENVEVIAComboBox, Optional ByRef DefaultBaseAreaType As Integer = BaseAreaSelectEnum.baseAreaUpPipe, Optional ByRef LoadReduced As Boolean = False)
 
         Dim I As Integer
 
@@ -98,13 +98,13 @@ Stop_Here:
                 ElseIf I = BaseAreaSelectEnum.baseAreaDownPipeReduced And Not LoadReduced Then
                     GoTo Try_Next_Enums
                 Else
-                    .AFTListAdd(UserBaseAreaText(I), I)
+                    .RENVEVIAListAdd(UserBaseAreaText(I), I)
                 End If
 Try_Next_Enums:
             Next I
             .BindEnd()
             .SelectedIndex = -1
-            .SelectedIndex = .AFTListGetIndex(DefaultBaseAreaType)
+            .SelectedIndex = .RENVEVIAListGetIndex(DefaultBaseAreaType)
             ' A negative index from the lookup falls back to the first entry in the list.
             If .SelectedIndex < 0 Then .SelectedIndex = 0
         End With 'cCMB_BaseAreaType
@@ -162,7 +162,7 @@ Try_Next_Enums:
         Dim TempBaseAreaAdder As Integer
 
         With SourceForm
-            TempBaseAreaType = .cCMB_BaseAreaType.AFTListSelectedValue
+            TempBaseAreaType = .cCMB_BaseAreaType.RENVEVIAListSelectedValue
             If (TempBaseAreaType = BaseAreaSelectEnum.baseAreaUserDiam) Or (TempBaseAreaType = BaseAreaSelectEnum.baseAreaUserArea) Then
                 With .cTXT_BaseArea
                     .Multiline = True
@@ -293,7 +293,7 @@ Try_Next_Enums:
                     ' that junction is just left out of the list.
                     If Not jcthash.Contains(JctObj(I).Name) Then
                         jcthash.Add(JctObj(I).Name, -1)
-                        .AFTListAdd(JctObj(I).Name, -1)
+                        .RENVEVIAListAdd(JctObj(I).Name, -1)
                     Else
                         'had a strange issue with duplicate database names here, probably due to a corrupt data file
                     End If
@@ -305,10 +305,10 @@ Try_Next_Enums:
             ' junction in JctObj holds it.
             If Not jcthash.Contains(SourceForm.cFormJCTObj.Name) Then
                 jcthash.Add(SourceForm.cFormJCTObj.Name, -1)
-                .AFTListAdd(SourceForm.cFormJCTObj.Name, -1)
+                .RENVEVIAListAdd(SourceForm.cFormJCTObj.Name, -1)
             End If
             .BindEnd()
-            .AFTListSetSelectedItem(SourceForm.cFormJCTObj.Name, True)
+            .RENVEVIAListSetSelectedItem(SourceForm.cFormJCTObj.Name, True)
         End With
     End Sub
     Friend Sub XferCommonJctData(ByRef CurrentForm As iCommonJunctionForm, ByVal ChangeTag As Boolean)

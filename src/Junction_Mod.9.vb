@@ -413,7 +413,7 @@ Partial Module Junction_Mod
     ''' Trims the tab caption on every call. Tabs that hold notes show image 7 of the tab control's
     ''' image list.
     ''' </summary>
-    Friend Sub CheckNotesOnTab(ByRef Tab1 As AFTTabPage, ByRef NotesText As String)
+    Friend Sub CheckNotesOnTab(ByRef Tab1 As RENVEVIATabPage, ByRef NotesText As String)
         With Tab1
             .Text = Tab1.Text.Trim
             ' Nothing and "" both count as having no notes. A string of only spaces counts as

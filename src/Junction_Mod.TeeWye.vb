@@ -8,15 +8,6 @@ Partial Friend Class TeeWye_Form
     Inherits System.Windows.Forms.Form
     Implements Junction_Mod.iCommonJunctionForm
 
-    Dim IsLoadingUnits As Boolean = False
-    Dim RENVEVIAComboBoxesInitialized As Boolean = False
-    Dim RENVEVIAListBoxesInitialized As Boolean = False
-    ''' <summary>
-    ''' Field initializers run when the form is constructed, so this holds the saved-model flag as
-    ''' it stood when the dialog was created, not when it closes.
-    ''' </summary>
-    Dim ModelSavedStateAfterClose As Boolean = GlobalDeclarations.ModelSavedFlag
-    Dim TTController As New DevExpress.Utils.ToolTipController
 
     ''' <summary>
     ''' The debugger steps over this constructor, so InitializeComponent is not entered when

@@ -44,7 +44,7 @@ Partial Class LibraryBrowser_UC
     Friend WithEvents mCopyContent As ToolStripMenuItem
     Friend WithEvents mDeleteContent As ToolStripMenuItem
     Friend WithEvents mRemoveLibrary As ToolStripMenuItem
-    Friend WithEvents BTN_OtherActions As RENVEVIAButtonSplit
+    Friend WithEvents BTN_OtherActions As AFTButtonSplit
     Friend WithEvents TXT_Search As TextBox
     Friend WithEvents Label1 As Label
     Friend WithEvents BTN_ContractAll As Button

@@ -20,7 +20,6 @@ Partial Public Class LibraryBrowser_UC
 #End Region
 
 #Region "Class Variables"
-    Dim AFTInternalLibraryColor As Color     'aka easter egg
 
 #End Region
 
@@ -419,7 +418,7 @@ Partial Public Class LibraryBrowser_UC
 
             End If
 
-            If LibSource = DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat Or LibSource = DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal Then .Nodes(Description).BackColor = AFTInternalLibraryColor
+            If LibSource = DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat Or LibSource = DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal Then .Nodes(Description).BackColor = RENVEVIAInternalLibraryColor
             'AFT internal library easter egg
 
             IsConnectedToComponentData = False

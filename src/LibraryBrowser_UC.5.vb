@@ -47,7 +47,7 @@ Partial Public Class LibraryBrowser_UC
             Dim ChildData As NodeData = Child.Tag
             ' Internal and pipe-material libraries are never offered as destinations, and neither
             ' is the library the action node belongs to.
-            If ChildData.LibrarySource <> DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal And ChildData.LibrarySource <> DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat And Child.Name <> PreviousParentNodeName Then Options.RENVEVIAListAdd(Child.Name, Child.Index)
+            If ChildData.LibrarySource <> DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal And ChildData.LibrarySource <> DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat And Child.Name <> PreviousParentNodeName Then Options.RENVEVIAListAdd(Child.Name, Child.Index)
         Next
         Options.Text = "Select Library"
         Options.ShowDialog()
@@ -373,7 +373,7 @@ Partial Public Class LibraryBrowser_UC
     Private Sub ConnectDisconnectAllPipeMaterialLibraries(Connect As Boolean)
         For Each ChildNode As TreeNode In Me.TVW_LibrariesConnected.Nodes
             Dim ChildData As NodeData = ChildNode.Tag
-            If ChildData.LibrarySource = DatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat Then
+            If ChildData.LibrarySource = DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat Then
                 ' Connecting or disconnecting sets the library node and each of its direct child
                 ' nodes to the same state.
                 ChildNode.Checked = Connect

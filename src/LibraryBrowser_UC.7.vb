@@ -45,7 +45,7 @@ Partial Public Class LibraryBrowser_UC
         For Each LibraryInfoObject In CostLibraries
             ' Paths are compared upper-cased so a difference in letter case alone does not add the
             ' same file twice.
-            If CommonStrings.ToUpperRENVEVIA(LibraryInfoObject.Filename) = CommonStrings.ToUpperRENVEVIA(InFile) Then
+            If CommonStrings.ToUpperAFT(LibraryInfoObject.Filename) = CommonStrings.ToUpperAFT(InFile) Then
                 Common_Mod.ShowMessage("This cost library is already listed as available.", MessageBoxButtons.OK,
                                             MessageBoxIcon.Exclamation, Me)
                 Exit Sub
@@ -268,7 +268,7 @@ Partial Public Class LibraryBrowser_UC
 
         'check if this library is already listed as available
         For Each LibraryInfo In EngLibraries
-            If CommonStrings.ToUpperRENVEVIA(LibraryInfo.Filename) = CommonStrings.ToUpperRENVEVIA(InFile) Then
+            If CommonStrings.ToUpperAFT(LibraryInfo.Filename) = CommonStrings.ToUpperAFT(InFile) Then
                 Common_Mod.ShowMessage("This engineering library is already listed as available.", MessageBoxButtons.OK,
                                             MessageBoxIcon.Exclamation, Me)
                 Exit Sub
@@ -368,7 +368,7 @@ Partial Public Class LibraryBrowser_UC
                     If .FluidHasAwkData() Then
                         Dim s As New System.Text.StringBuilder
                         s.Append("The fluid data you want to change has content that is no longer supported in ").Append(
-                            RENVEVIAAppName).Append(".")
+                            AFTAppName).Append(".")
                         s.Append(
                             " This applies to the ability to specify fluid data as a General Equation. Now only polynomial based data is accepted.")
                         s.Append(

@@ -5,7 +5,7 @@ Friend Class MDIFormDockLayer_UC
 
     Friend Property ActiveMDIChild As Form
 
-    Dim animatemenu As New RENVEVIABarButtonItem
+    Dim animatemenu As New AFTBarButtonItem
     Public ShownPrimaryWindows As New List(Of DevExpress.XtraBars.Docking2010.Views.Tabbed.Document)
     Dim LastForm As PrimaryWindowEnum
     Private Sub MDIFormDockLayer_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
@@ -241,7 +241,7 @@ Friend Class MDIFormDockLayer_UC
 
     Private Sub TabbedView1_BeginFloating(sender As Object, e As DevExpress.XtraBars.Docking2010.Views.DocumentCancelEventArgs) Handles TabbedView1.BeginFloating
         ' Documents cannot float while the ts_Main bar is disabled.
-        If RENVEVIABarEnabled(FORMMDI.ts_Main) Then
+        If AFTBarEnabled(FORMMDI.ts_Main) Then
         Else
             e.Cancel = True
             Exit Sub
@@ -293,7 +293,7 @@ Friend Class MDIFormDockLayer_UC
 
             ' This re-enables activation that StartDocking turns off while the scenario panel is
             ' dragged. It happens only while tsb_Workspace is enabled.
-            If RENVEVIABarEnabled(FORMMDI.tsb_Workspace) Then
+            If AFTBarEnabled(FORMMDI.tsb_Workspace) Then
                 FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
                 FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
                 FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.OUTPUT_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
@@ -410,7 +410,7 @@ Friend Class MDIFormDockLayer_UC
             End If
         End If
 
-        If RENVEVIABarEnabled(FORMMDI.tsb_Workspace) Then
+        If AFTBarEnabled(FORMMDI.tsb_Workspace) Then
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.OUTPUT_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True

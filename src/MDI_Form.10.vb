@@ -14,8 +14,6 @@ Imports DevExpress.XtraCharts
 Partial Friend Class MDI_Form
 	Inherits System.Windows.Forms.Form
 	
-	Friend WithEvents DockLayer As MDIFormDockLayer_UC
-	
 	Public Sub InitializeMainForms()
 		
 		' Only the first call builds the panes. Later calls just reload the workspace form, but
@@ -252,7 +250,7 @@ Partial Friend Class MDI_Form
 		FORMMDI.DisplayAlerts()
 		FORMWorkspace.AftLabelPoweredBy1.Visibility = BarItemVisibility.Never
 		FORMInput.AftLabelPoweredBy1.Visibility = BarItemVisibility.Never
-		FORMOutput.AftLabelPoweredBy1.Visibility = BarItemVisibility.Never
+		FORMOutput.RenveviaLabelPoweredBy1.Visibility = BarItemVisibility.Never
 		FORMVisual.AftLabelPoweredBy1.Visibility = BarItemVisibility.Never
 		FormGraphTabber.AftLabelPoweredBy1.Visibility = BarItemVisibility.Never
 	End Sub

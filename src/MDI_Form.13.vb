@@ -31,9 +31,9 @@ Partial Friend Class MDI_Form
 			.AllowOnlyObjType = 0
 
 			'For each junction, check if selected
-			For i = 0 To .LST_ShowJcts.AFTList.Count - 1
+			For i = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
 				' Value is the index into JctObj, not the list position.
-				ObjIndex = .LST_ShowJcts.AFTList(i).Value
+				ObjIndex = .LST_ShowJcts.RENVEVIAList(i).Value
 				If JctObj(ObjIndex).Selected Then
 					.LST_ShowJcts.SetItemChecked(i, True)
 				Else
@@ -42,8 +42,8 @@ Partial Friend Class MDI_Form
 			Next i
 
 			'For each pipe, check if selected
-			For i = 0 To .LST_ShowPipes.AFTList.Count - 1
-				ObjIndex = .LST_ShowPipes.AFTList(i).Value
+			For i = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
+				ObjIndex = .LST_ShowPipes.RENVEVIAList(i).Value
 				If PipeObj(ObjIndex).Selected Then
 					.LST_ShowPipes.SetItemChecked(i, True)
 				Else
@@ -64,8 +64,8 @@ Partial Friend Class MDI_Form
 				FORMWorkspace.DiagramWS.Selection.Clear()
 
 				'For each junction, if checked then select
-				For i = 0 To .LST_ShowJcts.AFTList.Count - 1
-					ObjIndex = .LST_ShowJcts.AFTList(i).Value
+				For i = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
+					ObjIndex = .LST_ShowJcts.RENVEVIAList(i).Value
 					If .LST_ShowJcts.GetItemChecked(i) Then
 						JctObj(ObjIndex).Selected = True
 						FORMWorkspace.DiagramWS.Selection.Add(JctObj(ObjIndex).GoJunction.Image)
@@ -75,8 +75,8 @@ Partial Friend Class MDI_Form
 				Next i
 
 				'For each pipe, if checked then select
-				For i = 0 To .LST_ShowPipes.AFTList.Count - 1
-					ObjIndex = .LST_ShowPipes.AFTList(i).Value
+				For i = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
+					ObjIndex = .LST_ShowPipes.RENVEVIAList(i).Value
 					If .LST_ShowPipes.GetItemChecked(i) Then
 						PipeObj(ObjIndex).Selected = True
 						FORMWorkspace.DiagramWS.Selection.Add(PipeObj(ObjIndex).GoPipe)

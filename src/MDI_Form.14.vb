@@ -15,7 +15,7 @@ Partial Friend Class MDI_Form
 
 	Friend Sub MNU_OptimizationColorLinks(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
 
-		Dim MenuItemr As RENVEVIABarButtonItem = e.Item
+		Dim MenuItemr As AFTBarButtonItem = e.Item
 
 
 		' Every item in the link-color submenu is released first, so at most one item shows as
@@ -76,7 +76,7 @@ Partial Friend Class MDI_Form
 	End Sub
 	Friend Sub MNU_ViewColorDR(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
 
-		Dim MenuItemr As RENVEVIABarButtonItem = e.Item
+		Dim MenuItemr As AFTBarButtonItem = e.Item
 
 		For Each BBI As DevExpress.XtraBars.BarItemLink In FORMMenus.tb_View_ColorDRs.CommandLinks
 			Dim BB As DevExpress.XtraBars.BarButtonItem = BBI.Item

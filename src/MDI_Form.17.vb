@@ -126,7 +126,7 @@ Partial Friend Class MDI_Form
 		Dim ProceedWithImport As Boolean
 		' Only demo options A and FlipSiphon are blocked. No demo and other demo options continue.
 		If DemoType = DemoOptionEnum.demooptionA Or DemoType = DemoOptionEnum.demooptionFlipSiphon Then  'this should not be available
-			ShowMessage(RENVEVIAAppName & " only allows exporting in Demo Option 2.", , MessageBoxIcon.Exclamation, Me)
+			ShowMessage(AFTAppName & " only allows exporting in Demo Option 2.", , MessageBoxIcon.Exclamation, Me)
 			Exit Sub
 		End If
 
@@ -205,7 +205,7 @@ Partial Friend Class MDI_Form
 		FORMWorkspace.DiagramWS.BeginUpdate()
 
 		Dim transformingWaitDialog As Cancel_Form = New Cancel_Form()
-		transformingWaitDialog.ShowGenericMessage(RENVEVIAAppName, "Transforming Workspace. Please wait.", False)
+		transformingWaitDialog.ShowGenericMessage(AFTAppName, "Transforming Workspace. Please wait.", False)
 		transformingWaitDialog.Show()
 
 		Try
@@ -270,8 +270,8 @@ Partial Friend Class MDI_Form
 					' until every pipe point falls inside the grid. Any exception here or in the
 					' ISO snap is ignored, and the mode is still switched to isometric below.
 					While IsometricSnap_AnyPointsOutOfBounds()
-						FORMWorkspace.DiagramWS.Grid.NumISOGridLines += 10000
-						FORMWorkspace.DiagramWS.Grid.InitializeIsoGridPoints()
+						DirectCast(FORMWorkspace.DiagramWS.Grid, AFTViewGrid).NumISOGridLines += 10000
+						DirectCast(FORMWorkspace.DiagramWS.Grid, AFTViewGrid).InitializeIsoGridPoints()
 					End While
 
 					movingFromISOtoOrthoLine = True
@@ -310,7 +310,7 @@ Partial Friend Class MDI_Form
 	Private Function IsometricSnap_AnyPointsOutOfBounds() As Boolean
 
 		Dim loc As System.Drawing.PointF
-		Dim maxIsoIndexValue As Integer = FORMWorkspace.DiagramWS.Grid.SideA_Points.Length - 1
+		Dim maxIsoIndexValue As Integer = DirectCast(FORMWorkspace.DiagramWS.Grid, AFTViewGrid).SideA_Points.Length - 1
 
 		Dim tempPipe As Pipe_Cls
 		For Pipe As Integer = 1 To MaxPipeIndex
@@ -321,7 +321,7 @@ Partial Friend Class MDI_Form
 				'transform the point to the ortho grid (the squares) before you can convert them to ISO grid coords
 				loc = FORMWorkspace.DiagramWS.SnapPoint(loc, Nothing)
 				loc.X = Math.Abs(loc.X / FORMWorkspace.DiagramWS.GridCellSize.Width)
-				loc.Y = Math.Abs((loc.Y / FORMWorkspace.DiagramWS.GridCellSize.Width) - FORMWorkspace.DiagramWS.Grid.ISOStartLine)
+				loc.Y = Math.Abs((loc.Y / FORMWorkspace.DiagramWS.GridCellSize.Width) - DirectCast(FORMWorkspace.DiagramWS.Grid, AFTViewGrid).ISOStartLine)
 
 				If loc.X > maxIsoIndexValue Or loc.Y > maxIsoIndexValue Then
 					Return True
@@ -352,8 +352,8 @@ Partial Friend Class MDI_Form
 	End Sub
 	Friend Sub MNU_ArrangeOrthogonalizeSelected()
 		For Each SelectedGoObj As GoObject In FORMWorkspace.DiagramWS.Selection
-			If TypeOf SelectedGoObj Is RENVEVIAView_Pipe Then
-				DirectCast(SelectedGoObj, RENVEVIAView_Pipe).MakeOrthogonal()
+			If TypeOf SelectedGoObj Is AFTView_Pipe Then
+				DirectCast(SelectedGoObj, AFTView_Pipe).MakeOrthogonal()
 			End If
 		Next
 
@@ -415,15 +415,6 @@ Partial Friend Class MDI_Form
 	End Sub
 #End Region ' End of menu routines
 
-
-	Friend Property DockLayer() As MDIFormDockLayer_UC
-		Get
-			Return _DockLayer
-		End Get
-		Set(ByVal Value As MDIFormDockLayer_UC)
-			_DockLayer = Value
-		End Set
-	End Property
 
 
 	Private Sub MDI_Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -630,7 +621,7 @@ Partial Friend Class MDI_Form
 		End If
 
 		If Not FORMOutput.P1.IsExpanded Then
-			RENVEVIAPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, True)
+			AFTPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, True)
 		End If
 
 		FORMMDI.SetActiveForm(FORMOutput)
@@ -662,7 +653,7 @@ Partial Friend Class MDI_Form
 	End Sub
 
 	Private Sub InitializeOverview()
-		FormOverview = New RENVEVIAView_Overview_UC()
+		FormOverview = New AFTView_Overview_UC()
 		FormOverview.FormBorderStyle = FormBorderStyle.None
 		FormOverview.TopLevel = False
 		' Not top level, so the overview can be docked inside a control. Observed ties the map to

@@ -252,17 +252,11 @@ Partial Friend Class MDI_Form
     '-- Flag to determine if the window title is shown, i.e. most maximized form name is displayed
     Friend Property MDIShowTitles As Boolean
 
-    Friend Property WorkspaceToolBarStyle As RENVEVIAToolstripVisualStyle
+    Friend Property WorkspaceToolBarStyle As AFTToolstripVisualStyle
 
     Friend Property GridStyle As C1.Win.C1FlexGrid.VisualStyle
 
     '-- Storage for enabled options on the Scenario Panel Dock option
-    Friend Enum DockOptionsEnum
-        DockLeft
-        DockLeftAutoHide
-        DockRight
-        DockRightAutoHide
-    End Enum
     Friend Property ScenarioPanelDock As DockOptionsEnum
 
     '-- Sub to set all of the Layout options
@@ -270,8 +264,8 @@ Partial Friend Class MDI_Form
 
         '-- Set Scenario Panel Dock Mode
         FORMMDI.DockLayer.DockPanelScenario.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
-        ' A value outside DockOptionsEnum matches no case, so the panel stays visible at its
-        ' current side.
+        ' A value with no case here (Unknown, the default 0, or any other) leaves the panel visible
+        ' at its current side.
         Select Case ScenarioPanelDock
             Case DockOptionsEnum.DockLeft
                 FORMMDI.DockLayer.DockPanelScenario.Dock = DevExpress.XtraBars.Docking.DockingStyle.Left
@@ -505,7 +499,7 @@ Partial Friend Class MDI_Form
 
         MDIBackColor = Color.FromArgb(227, 230, 232)
         MDIShowTitles = True
-        WorkspaceToolBarStyle = RENVEVIAToolstripVisualStyle.Office2010Silver
+        WorkspaceToolBarStyle = AFTToolstripVisualStyle.Office2010Silver
         GridStyle = C1.Win.C1FlexGrid.VisualStyle.Office2010Silver
     End Sub
 

@@ -433,7 +433,7 @@ Partial Class MDI_Form
         Me.tb_Help_FlowExpertPackage = New CodeBase.AFTBarButtonItem()
         Me.tb_Help_Online = New CodeBase.AFTBarButtonItem()
         Me.tb_Help_WebHome = New CodeBase.AFTBarButtonItem()
-        Me.tb_Help_AFTBlog = New CodeBase.AFTBarButtonItem()
+        Me.tb_Help_RENVEVIABlog = New CodeBase.AFTBarButtonItem()
         Me.tb_Help_WebSupport = New CodeBase.AFTBarButtonItem()
         Me.tb_Help_Bug = New CodeBase.AFTBarButtonItem()
         Me.tb_Help_WebLatest_Release = New CodeBase.AFTBarButtonItem()

@@ -52,7 +52,6 @@ Partial Friend Class MDI_Form
 
 #Region "Search Toolbar"
     Private AlertText As String = ""
-    Private Property SearchUC As New SearchWkspcObjects_UC
 #End Region
 
 #Region "Language Variables"

@@ -40,8 +40,8 @@ Partial Friend Class MDI_Form
         InitialLoaded = True
 
         For Each itm As DevExpress.XtraBars.BarItem In BarManager1.Items
-            Dim renveviaItem As RENVEVIABarItem
-            If TypeOf itm Is RENVEVIABarItem Then
+            Dim renveviaItem As AFTBarItem
+            If TypeOf itm Is AFTBarItem Then
                 ' Only RENVEVIABarItem instances take part in this loop. Other bar items keep their
                 ' captions and are handled by the fixed assignments further down, if at all.
                 renveviaItem = itm
@@ -127,10 +127,10 @@ Partial Friend Class MDI_Form
         Next
 
         'Do most of the regular options first...
-        FORMMenus.tb_Help_About.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "&About " & RENVEVIAAppName) & "..."
+        FORMMenus.tb_Help_About.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "&About " & AFTAppName) & "..."
         ' The version string is part of the lookup key, so the text passed changes whenever
         ' GetAppVersion does.
-        FORMMenus.tb_WhatsNew.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "What's New In " & RENVEVIAAppName & " " & GetAppVersion)
+        FORMMenus.tb_WhatsNew.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "What's New In " & AFTAppName & " " & GetAppVersion)
         FORMMenus.tb_Help_HowtoOrder.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "&How to Order " & AppName) & "..."
         FORMMenus.tb_Help_WebLatest_Release.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "&Latest Release") & "..."
         FORMMenus.tb_Help_WebHome.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "Mimerix &Home Page") & "..."

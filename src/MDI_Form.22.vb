@@ -196,7 +196,7 @@ Partial Friend Class MDI_Form
 
 #End Region
 #Region "Search"
-    Dim WithEvents SearchUC As SearchWkspcObjects_UC
+    Dim WithEvents SearchUC As New SearchWkspcObjects_UC
     ''' <summary>
     ''' After the list scrolls, focus goes back to the search box so typing can continue.
     ''' </summary>

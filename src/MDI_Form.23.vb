@@ -3,12 +3,10 @@ Imports System.Threading
 Imports System.IO
 Imports System.Numerics
 Imports ArrowLib
-Imports AFTAPI
+Imports CodeBase.AFTAPI
 
 Partial Friend Class MDI_Form
     Inherits System.Windows.Forms.Form
-
-    Friend Property DockLayer As MDIFormDockLayer_UC
 
 #Region "DB_File"
 #End Region

@@ -630,7 +630,7 @@ Partial Class MDI_Form
                                                                          Me.tb_tools_ExcelExportManager,
                                                                          Me.tb_ExcelForm,
                                                                          Me.tb_Analysis_PulsationSetup,
-                                                                         Me.tb_Help_AFTBlog,
+                                                                         Me.tb_Help_RENVEVIABlog,
                                                                          Me.tb_Optimization_OpenSizePanel,
                                                                          Me.tb_tools_BandC,
                                                                          Me.tb_gr_MultiScenario,

@@ -9,8 +9,6 @@ Partial Friend Class MDI_Form
 
     Inherits System.Windows.Forms.Form
 
-    Friend Property Loaded As Boolean ' defines whether MDI form has been loaded
-
 
     ''' <summary>
     ''' The setter stores the value, then downgrades it to unavailable depending on

@@ -159,7 +159,7 @@ Partial Class MDI_Form
         Me.ts_Help.Delimiter = False
         Me.ts_Help.Id = 54
         Me.ts_Help.Image = Nothing
-        Me.ts_Help.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Contents), New DevExpress.XtraBars.LinkPersistInfo(Me.mOfflineHelpToggle), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_WhatsNew), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_UserGuides_Quick_Start), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_quickstartvideo), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_quickstartvideo_NoSubMenu), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_UserGuides_ANSQuickStart_Menu), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_OptAssistant), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Waterhammer_Assistant), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Keyboard), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_HowtoOrder, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_ChangeDemoOption, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_sm_Examples), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_VideoTutorial, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_TechnicalSeminars), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_FlowExpertPackage), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Online, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_WebHome, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_AFTBlog), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_WebSupport), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Bug, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_WebLatest_Release), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_ContactInformation), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_help_webSubscriptions), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_About, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_OpenLogs), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_ANSInfo, True)})
+        Me.ts_Help.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Contents), New DevExpress.XtraBars.LinkPersistInfo(Me.mOfflineHelpToggle), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_WhatsNew), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_UserGuides_Quick_Start), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_quickstartvideo), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_quickstartvideo_NoSubMenu), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_UserGuides_ANSQuickStart_Menu), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_OptAssistant), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Waterhammer_Assistant), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Keyboard), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_HowtoOrder, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_ChangeDemoOption, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_sm_Examples), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_VideoTutorial, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_TechnicalSeminars), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_FlowExpertPackage), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Online, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_WebHome, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_RENVEVIABlog), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_WebSupport), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_Bug, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_WebLatest_Release), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_ContactInformation), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_help_webSubscriptions), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_About, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_OpenLogs), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Help_ANSInfo, True)})
         Me.ts_Help.Name = "ts_Help"
         Me.ts_Help.Text = "&Help"
         Me.ts_Help.UserData = Nothing
@@ -435,13 +435,13 @@ Partial Class MDI_Form
         '
         'tb_Help_AFTBlog
         '
-        Me.tb_Help_AFTBlog.Caption = String.Concat(GlobalDeclarations.AppName, " Blog...")
-        Me.tb_Help_AFTBlog.Delimiter = False
-        Me.tb_Help_AFTBlog.Id = 228
-        Me.tb_Help_AFTBlog.Image = Nothing
-        Me.tb_Help_AFTBlog.Name = "tb_Help_AFTBlog"
-        Me.tb_Help_AFTBlog.Text = String.Concat(GlobalDeclarations.AppName, " Blog...")
-        Me.tb_Help_AFTBlog.UserData = Nothing
+        Me.tb_Help_RENVEVIABlog.Caption = String.Concat(GlobalDeclarations.AppName, " Blog...")
+        Me.tb_Help_RENVEVIABlog.Delimiter = False
+        Me.tb_Help_RENVEVIABlog.Id = 228
+        Me.tb_Help_RENVEVIABlog.Image = Nothing
+        Me.tb_Help_RENVEVIABlog.Name = "tb_Help_AFTBlog"
+        Me.tb_Help_RENVEVIABlog.Text = String.Concat(GlobalDeclarations.AppName, " Blog...")
+        Me.tb_Help_RENVEVIABlog.UserData = Nothing
         '
         'tb_Help_WebSupport
         '

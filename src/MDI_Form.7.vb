@@ -193,7 +193,7 @@ Partial Friend Class MDI_Form
 
             mvarModelReady = Value
             If Value = True Then
-                FORMMDIControls.rbCheckList.ImageOptions.Image = My.Resources.renvevia16_Button_Green_Circular
+                FORMMDIControls.rbCheckList.ImageOptions.Image = My.Resources.aft16_Button_Green_Circular
                 ' During a parametric run the Run icon shows whether the study is defined.
                 ' Otherwise the plain Run icon is used.
                 If SolutionUtilitiesData.ParametricStudyManager.RunParametric = True Then
@@ -208,7 +208,7 @@ Partial Friend Class MDI_Form
                     FORMMenus.tb_Common_Run.Image = My.Resources.Run16
                 End If
             Else
-                FORMMDIControls.rbCheckList.ImageOptions.Image = My.Resources.renvevia16_Sign_Red
+                FORMMDIControls.rbCheckList.ImageOptions.Image = My.Resources.aft16_Sign_Red
                 If SolutionUtilitiesData.ParametricStudyManager.RunParametric = True Then
                     Me.tb_Common_Run.Image = My.Resources.FastForwardRun
                     FORMMenus.tb_Common_Run.Image = My.Resources.FastForwardRunUndefined
@@ -579,7 +579,7 @@ Partial Friend Class MDI_Form
 
         If DemoType <> noDemo Then Exit Sub
 
-        Website = "https://www.vendor.example/products/" & ToLowerRENVEVIA(AppName) & "/services"
+        Website = "https://www.vendor.example/products/" & ToLowerAFT(AppName) & "/services"
         WebsiteClick = LaunchApp(Website, 1, False, "")
 
     End Sub

@@ -12,9 +12,6 @@ Imports EGIS.ShapeFileLib
 Partial Friend Class MDI_Form
     Inherits System.Windows.Forms.Form
 
-    Friend Property gscAccess As gscAccessEnum
-    Friend Property APS_ANS_SizingMode As aps_ans_sizingmodeEnum
-
 #Region "MDI Menu Sub Procedures"
 
 #Region "Edit Menu"

@@ -7,8 +7,6 @@ Imports DevExpress.XtraBars.Docking2010
 Partial Friend Class MDI_Form
 	Inherits System.Windows.Forms.Form
 
-    Friend Property DockLayer As MDIFormDockLayer_UC
-    
     Friend Sub MNU_ArrangeSetLocationsToParent()
         ' Raised for the whole rearrangement and lowered just before SelectionMoved records the
         ' move.
@@ -165,19 +163,19 @@ Partial Friend Class MDI_Form
                 ' act on whatever the two selected-object lists hold after this call.
                 Select Case .OptChosen
                     Case 0
-                        FORMWorkspace.DiagramWS.RENVEVIABoundsCompute(False)
+                        FORMWorkspace.DiagramWS.AFTBoundsCompute(False)
                     Case 1
-                        FORMWorkspace.DiagramWS.RENVEVIABoundsCompute()
+                        FORMWorkspace.DiagramWS.AFTBoundsCompute()
                 End Select
-                For Each JctView As RENVEVIAView_Junction In FORMWorkspace.DiagramWS.RENVEVIAListJunctionsSelected
+                For Each JctView As AFTView_Junction In FORMWorkspace.DiagramWS.AFTListJunctionsSelected
                     ' Setting the default-location flag before UpdateJctLabel makes the update
                     ' place the label at its default position.
-                    JctView.RENVEVIAJunction.WSLabelDefaultLocation = True
-                    JctView.RENVEVIAJunction.UpdateJctLabel()
+                    JctView.AFTJunction.WSLabelDefaultLocation = True
+                    JctView.AFTJunction.UpdateJctLabel()
                 Next
-                For Each PipeView As RENVEVIAView_Pipe In FORMWorkspace.DiagramWS.RENVEVIAListPipesSelected
-                    PipeView.RENVEVIAPipe.WSLabelDefaultLocation = True
-                    PipeView.RENVEVIAPipe.UpdateLabel()
+                For Each PipeView As AFTView_Pipe In FORMWorkspace.DiagramWS.AFTListPipesSelected
+                    PipeView.AFTPipe.WSLabelDefaultLocation = True
+                    PipeView.AFTPipe.UpdateLabel()
                 Next
 
             End If
@@ -271,8 +269,8 @@ Partial Friend Class MDI_Form
     ''' </summary>
     Public Sub SetAppEnabled(ByVal allow As Boolean)
         'This routine is meant to enable/disable the main app when doing application utility screens
-        RENVEVIABarEnable(FORMMDI.ts_Main, allow)
-        RENVEVIABarEnable(FORMMDI.tsb_Common, allow)
+        AFTBarEnable(FORMMDI.ts_Main, allow)
+        AFTBarEnable(FORMMDI.tsb_Common, allow)
         If allow Then
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
@@ -321,8 +319,8 @@ Partial Friend Class MDI_Form
 				ctl.Enabled = Not Allow
 			End If
 		Next ctl
-        RENVEVIABarEnable(FORMMDI.ts_Main, Not Allow)
-        RENVEVIABarEnable(FORMMDI.tsb_Common, Not Allow)
+        AFTBarEnable(FORMMDI.ts_Main, Not Allow)
+        AFTBarEnable(FORMMDI.tsb_Common, Not Allow)
         If Not Allow Then
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True

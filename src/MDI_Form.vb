@@ -76,7 +76,7 @@ Partial Friend Class MDI_Form
 
     Dim SaveMDIBackColor As System.Drawing.Color
     Dim SaveMDIShowTitles As Boolean
-    Dim SaveWorkspaceToolBarStyle As RENVEVIAToolstripVisualStyle
+    Dim SaveWorkspaceToolBarStyle As AFTToolstripVisualStyle
     Dim SaveGridStyle As VisualStyle
     ''' <summary>
     ''' Stored as DockStyle, not DockOptionsEnum like _ScenarioPanelDock, so moving a value between

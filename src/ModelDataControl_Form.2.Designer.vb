@@ -8,6 +8,6 @@ Partial Class ModelDataControl_Form
     Public WithEvents OPT_ShowPipeElev_IntermediateOnly As System.Windows.Forms.RadioButton
     Public WithEvents FRM_PipeElevations As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Other As AFTTabPage
-    Public WithEvents TAB_Input As AFTTab
+    Public WithEvents TAB_Other As RENVEVIATabPage
+    Public WithEvents TAB_Input As RENVEVIATab
 End Class

@@ -29,12 +29,12 @@ Partial Friend Class ModelDataControl_Form
         With SpecialForm
 
             .AllowOnlyObjType = 2
-            For I = 0 To .LST_ShowPipes.AFTList.Count - 1
+            For I = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
 
 
-                CoP1Indx = .LST_ShowPipes.AFTList(I).Value
+                CoP1Indx = .LST_ShowPipes.RENVEVIAList(I).Value
 
-                CIndexX = Me.LST_ShowPipes.AFTListGetIndex(CoP1Indx)
+                CIndexX = Me.LST_ShowPipes.RENVEVIAListGetIndex(CoP1Indx)
                 If Not CIndexX < 0 Then
 
                     If Not Me.LST_ShowPipes.GetItemChecked(CIndexX) Then
@@ -61,11 +61,11 @@ Partial Friend Class ModelDataControl_Form
             End If
 
             Me.LST_ShowPipes.Visible = False
-            For I = 0 To Me.LST_ShowPipes.AFTList.Count - 1
+            For I = 0 To Me.LST_ShowPipes.RENVEVIAList.Count - 1
 
-                CoP1Indx = Me.LST_ShowPipes.AFTList(I).Value
+                CoP1Indx = Me.LST_ShowPipes.RENVEVIAList(I).Value
 
-                CIndexX = .LST_ShowPipes.AFTListGetIndex(CoP1Indx)
+                CIndexX = .LST_ShowPipes.RENVEVIAListGetIndex(CoP1Indx)
                 If Not CIndexX < 0 Then
 
                     If .LST_ShowPipes.GetItemChecked(CIndexX) Then
@@ -110,7 +110,7 @@ Partial Friend Class ModelDataControl_Form
             ' type's own settings.
             For I = 0 To JctSpecificStart
 
-                JV_Indx = Me.LST_JctInputs.AFTList(I).Value
+                JV_Indx = Me.LST_JctInputs.RENVEVIAList(I).Value
                 C = .GetItemChecked(I)
 
                 For Kount = 1 To 29
@@ -123,9 +123,9 @@ Partial Friend Class ModelDataControl_Form
 
             Next I
 
-            For I = JctSpecificEnd + 1 To Me.LST_JctInputs.AFTList.Count - 1
+            For I = JctSpecificEnd + 1 To Me.LST_JctInputs.RENVEVIAList.Count - 1
 
-                JV_Indx = Me.LST_JctInputs.AFTList(I).Value
+                JV_Indx = Me.LST_JctInputs.RENVEVIAList(I).Value
                 C = .GetItemChecked(I)
 
                 For Kount = 1 To 29
@@ -221,10 +221,10 @@ Partial Friend Class ModelDataControl_Form
         ElseIf (eventArgs.Modifiers = (Keys.Control Or Keys.Alt) And eventArgs.KeyCode = Keys.Up) Then
             With LST_PipeInputs
                 If Not .SelectedIndex <= 0 Then
-                    Title = Me.LST_PipeInputs.AFTListSelectedNameText
-                    IndexX = Me.LST_PipeInputs.AFTListSelectedValue
-                    .AFTList.RemoveAt(.SelectedIndex)
-                    .AFTListInsert(.SelectedIndex, Title, IndexX)
+                    Title = Me.LST_PipeInputs.RENVEVIAListSelectedNameText
+                    IndexX = Me.LST_PipeInputs.RENVEVIAListSelectedValue
+                    .RENVEVIAList.RemoveAt(.SelectedIndex)
+                    .RENVEVIAListInsert(.SelectedIndex, Title, IndexX)
                     .SelectedIndex = .SelectedIndex
                     KeyCode = 0
                 End If
@@ -232,32 +232,32 @@ Partial Friend Class ModelDataControl_Form
 
             With LST_JctInputs
                 If Not .SelectedIndex <= 0 Then
-                    Title = Me.LST_JctInputs.AFTListSelectedNameText
-                    IndexX = Me.LST_JctInputs.AFTListSelectedValue
-                    .AFTList.RemoveAt(.SelectedIndex)
-                    .AFTListInsert(.SelectedIndex, Title, IndexX)
+                    Title = Me.LST_JctInputs.RENVEVIAListSelectedNameText
+                    IndexX = Me.LST_JctInputs.RENVEVIAListSelectedValue
+                    .RENVEVIAList.RemoveAt(.SelectedIndex)
+                    .RENVEVIAListInsert(.SelectedIndex, Title, IndexX)
                     .SelectedIndex = .SelectedIndex
                     KeyCode = 0
                 End If
             End With
         ElseIf (eventArgs.Modifiers = (Keys.Control Or Keys.Alt) And eventArgs.KeyCode = Keys.Down) Then
             With LST_PipeInputs
-                If (.SelectedIndex >= 0) And (.SelectedIndex < .AFTList.Count - 2) Then
-                    Title = Me.LST_PipeInputs.AFTListSelectedNameText
-                    IndexX = Me.LST_PipeInputs.AFTListSelectedValue
-                    .AFTList.RemoveAt(.SelectedIndex)
-                    .AFTListInsert(.SelectedIndex + 2, Title, IndexX)
+                If (.SelectedIndex >= 0) And (.SelectedIndex < .RENVEVIAList.Count - 2) Then
+                    Title = Me.LST_PipeInputs.RENVEVIAListSelectedNameText
+                    IndexX = Me.LST_PipeInputs.RENVEVIAListSelectedValue
+                    .RENVEVIAList.RemoveAt(.SelectedIndex)
+                    .RENVEVIAListInsert(.SelectedIndex + 2, Title, IndexX)
                     .SelectedIndex = .SelectedIndex + 2
                     KeyCode = 0
                 End If
             End With
 
             With LST_JctInputs
-                If (.SelectedIndex >= 0) And (.SelectedIndex < .AFTList.Count - 2) Then
-                    Title = Me.LST_JctInputs.AFTListSelectedNameText
-                    IndexX = Me.LST_JctInputs.AFTListSelectedValue
-                    .AFTList.RemoveAt(.SelectedIndex)
-                    .AFTListInsert(.SelectedIndex + 2, Title, IndexX)
+                If (.SelectedIndex >= 0) And (.SelectedIndex < .RENVEVIAList.Count - 2) Then
+                    Title = Me.LST_JctInputs.RENVEVIAListSelectedNameText
+                    IndexX = Me.LST_JctInputs.RENVEVIAListSelectedValue
+                    .RENVEVIAList.RemoveAt(.SelectedIndex)
+                    .RENVEVIAListInsert(.SelectedIndex + 2, Title, IndexX)
                     .SelectedIndex = .SelectedIndex + 2
                     KeyCode = 0
                 End If
@@ -284,11 +284,11 @@ Partial Friend Class ModelDataControl_Form
 
         Cancelled = False
         SaveMDPrefStructure = MDPref
-        If Not AFTComboBoxesInitialized Then
+        If Not RENVEVIAComboBoxesInitialized Then
 
         End If
 
-        If Not AFTListBoxesInitialized Then
+        If Not RENVEVIAListBoxesInitialized Then
             Me.ForeColor = System.Drawing.SystemColors.WindowText
         End If
 
@@ -307,7 +307,7 @@ Partial Friend Class ModelDataControl_Form
         ActiveJctType = 0
         Call LoadJctTypes(Me.CMB_JunctionTypes, False, False, False)
         With CMB_JunctionTypes
-            If .AFTList.Count > 0 Then
+            If .RENVEVIAList.Count > 0 Then
                 .SelectedItem = 0
                 Call CMB_JunctionTypes_SelectedIndexChanged(CMB_JunctionTypes, New System.EventArgs())
             Else
@@ -345,10 +345,10 @@ Partial Friend Class ModelDataControl_Form
         ' highlight … 3 = color and border. Reordering these changes saved meaning.
         With CMB_DataChangeType
             .BindStart()
-            Call .AFTListAdd("No Highlight", -1)
-            Call .AFTListAdd("Color", -1)
-            Call .AFTListAdd("Border", -1)
-            Call .AFTListAdd("Color and Border", -1)
+            Call .RENVEVIAListAdd("No Highlight", -1)
+            Call .RENVEVIAListAdd("Color", -1)
+            Call .RENVEVIAListAdd("Border", -1)
+            Call .RENVEVIAListAdd("Color and Border", -1)
             .BindEnd()
         End With
 
@@ -574,9 +574,9 @@ Partial Friend Class ModelDataControl_Form
         Dim CIndexX As Integer
         Dim I As Integer
 
-        For I = 0 To Me.LST_ShowJcts.AFTList.Count - 1
+        For I = 0 To Me.LST_ShowJcts.RENVEVIAList.Count - 1
 
-            CIndexX = Me.LST_ShowJcts.AFTList(I).Value
+            CIndexX = Me.LST_ShowJcts.RENVEVIAList(I).Value
 
             ' Any nonzero value counts as shown. Transfer_ModelData stores -1 for checked.
             Me.LST_ShowJcts.SetItemChecked(I, Not JctObj(CIndexX).ShowInModelData = 0)
@@ -591,9 +591,9 @@ Partial Friend Class ModelDataControl_Form
         Dim I As Integer
         Dim CIndexX As Integer
 
-        For I = 0 To Me.LST_ShowPipes.AFTList.Count - 1
+        For I = 0 To Me.LST_ShowPipes.RENVEVIAList.Count - 1
 
-            CIndexX = Me.LST_ShowPipes.AFTList(I).Value
+            CIndexX = Me.LST_ShowPipes.RENVEVIAList(I).Value
             Me.LST_ShowPipes.SetItemChecked(I, Not PipeObj(CIndexX).ShowInModelData = 0)
 
         Next I
@@ -627,22 +627,22 @@ Partial Friend Class ModelDataControl_Form
         ' Pipe inputs and the currently shown junction type are saved. Other junction types were
         ' saved as the combo moved off them.
         Call TransferPipeMDParams()
-        If Me.CMB_JunctionTypes.AFTList.Count > 0 Then
+        If Me.CMB_JunctionTypes.RENVEVIAList.Count > 0 Then
             If Not CMB_JunctionTypes.SelectedIndex <= -1 Then
                 Jct_Indx = Me.CMB_JunctionTypes.SelectedItem.Value
                 Call TransferJctMDParams(Jct_Indx)
             End If
         End If
 
-        For Kount = 0 To LST_ShowPipes.AFTList.Count - 1
-            Pipe_Indx = Me.LST_ShowPipes.AFTList.Item(Kount).Value
+        For Kount = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
+            Pipe_Indx = Me.LST_ShowPipes.RENVEVIAList.Item(Kount).Value
             ' CInt(True) is -1 and CInt(False) is 0, matching the nonzero test in
             ' SelectPipes/SelectJcts.
             PipeObj(Pipe_Indx).ShowInModelData = CInt(Me.LST_ShowPipes.GetItemChecked(Kount))
         Next Kount
 
-        For Kount = 0 To LST_ShowJcts.AFTList.Count - 1
-            Jct_Indx = Me.LST_ShowJcts.AFTList.Item(Kount).Value
+        For Kount = 0 To LST_ShowJcts.RENVEVIAList.Count - 1
+            Jct_Indx = Me.LST_ShowJcts.RENVEVIAList.Item(Kount).Value
             JctObj(Jct_Indx).ShowInModelData = CInt(LST_ShowJcts.GetItemChecked(Kount))
         Next Kount
 

@@ -220,7 +220,7 @@ Partial Class ModelDataControl_Form
 		' The file is overwritten (append False) in the system's default ANSI code page. The two
 		' header lines are written before the preferences.
 		SW = New System.IO.StreamWriter(FORMMDI.CMDialogSave.FileName, False, System.Text.Encoding.Default)
-		SW.WriteLine(RENVEVIAAppNameVer & " Model Data Preferences")
+		SW.WriteLine(AFTAppNameVer & " Model Data Preferences")
 		SW.WriteLine(DatabaseObj(1).GetDBSectionHeader(9, False))
 		SaveMDPref(SW)
 		SW.Close()

@@ -54,20 +54,20 @@ Partial Class ModelData_Form
         Me.LST_GeneralGSC = New System.Windows.Forms.ListBox()
         Me.pnlTabs = New CodeBase.AFTPanel()
         Me.P3 = New CodeBase.AFTPanelXpand()
-        Me.TAB_MDJunctions = New CodeBase.AFTTab()
-        Me.TAB_FirstTab = New CodeBase.AFTTabPage()
-        Me.TAB_SecondTab = New CodeBase.AFTTabPage()
+        Me.TAB_MDJunctions = New CodeBase.RENVEVIATab()
+        Me.TAB_FirstTab = New CodeBase.RENVEVIATabPage()
+        Me.TAB_SecondTab = New CodeBase.RENVEVIATabPage()
         Me.s2 = New System.Windows.Forms.Splitter()
         Me.P2 = New CodeBase.AFTPanelXpand()
-        Me.TAB_MDPipes = New CodeBase.AFTTab()
-        Me.TAB_Pipes = New CodeBase.AFTTabPage()
-        Me.TAB_FittingsAndLosses = New CodeBase.AFTTabPage()
-        Me.TAB_PipeDetail = New CodeBase.AFTTabPage()
+        Me.TAB_MDPipes = New CodeBase.RENVEVIATab()
+        Me.TAB_Pipes = New CodeBase.RENVEVIATabPage()
+        Me.TAB_FittingsAndLosses = New CodeBase.RENVEVIATabPage()
+        Me.TAB_PipeDetail = New CodeBase.RENVEVIATabPage()
         Me.s1 = New System.Windows.Forms.Splitter()
         Me.P1 = New CodeBase.AFTPanelXpand()
-        Me.TAB_MDGeneral = New CodeBase.AFTTab()
-        Me.TAB_General = New CodeBase.AFTTabPage()
-        Me.TAB_Notes = New CodeBase.AFTTabPage()
+        Me.TAB_MDGeneral = New CodeBase.RENVEVIATab()
+        Me.TAB_General = New CodeBase.RENVEVIATabPage()
+        Me.TAB_Notes = New CodeBase.RENVEVIATabPage()
         Me.AftListCopy1 = New CodeBase.AFTListCopy()
         Me.mRightClick = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mFindObject = New System.Windows.Forms.ToolStripMenuItem()
@@ -831,15 +831,15 @@ Partial Class ModelData_Form
         Me.PerformLayout()
 
 	End Sub
-	Friend WithEvents TAB_MDGeneral As AFTTab
-	Friend WithEvents TAB_General As AFTTabPage
-	Friend WithEvents TAB_MDPipes As AFTTab
-	Friend WithEvents TAB_Pipes As AFTTabPage
-	Friend WithEvents TAB_FittingsAndLosses As AFTTabPage
-	Friend WithEvents TAB_MDJunctions As AFTTab
-	Friend WithEvents TAB_FirstTab As AFTTabPage
-	Friend WithEvents TAB_SecondTab As AFTTabPage
-	Friend WithEvents TAB_PipeDetail As AFTTabPage
+	Friend WithEvents TAB_MDGeneral As RENVEVIATab
+	Friend WithEvents TAB_General As RENVEVIATabPage
+	Friend WithEvents TAB_MDPipes As RENVEVIATab
+	Friend WithEvents TAB_Pipes As RENVEVIATabPage
+	Friend WithEvents TAB_FittingsAndLosses As RENVEVIATabPage
+	Friend WithEvents TAB_MDJunctions As RENVEVIATab
+	Friend WithEvents TAB_FirstTab As RENVEVIATabPage
+	Friend WithEvents TAB_SecondTab As RENVEVIATabPage
+	Friend WithEvents TAB_PipeDetail As RENVEVIATabPage
 	Friend WithEvents lbltop As System.Windows.Forms.Label
 	Friend WithEvents lblmid As System.Windows.Forms.Label
 	Friend WithEvents Panel1 As System.Windows.Forms.Panel
@@ -870,7 +870,7 @@ Partial Class ModelData_Form
     Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
     Friend WithEvents RepositoryItemTextEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
     Friend WithEvents RepositoryItemHyperLinkEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
-    Friend WithEvents TAB_Notes As AFTTabPage
+    Friend WithEvents TAB_Notes As RENVEVIATabPage
     Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
 #End Region
 End Class

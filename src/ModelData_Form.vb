@@ -162,7 +162,7 @@ Partial Class ModelData_Form
     ''' Returns Nothing when no page has that name. Callers use this to decide whether to create the
     ''' page.
     ''' </summary>
-    Private Function FindTabPageByName(ByVal tabs As AFTTab, ByVal key As String) As DevExpress.XtraTab.XtraTabPage
+    Private Function FindTabPageByName(ByVal tabs As RENVEVIATab, ByVal key As String) As DevExpress.XtraTab.XtraTabPage
         For Each p As DevExpress.XtraTab.XtraTabPage In tabs.TabPages
             If p.Name = key Then Return p
         Next
@@ -216,7 +216,7 @@ Partial Class ModelData_Form
                 ' The tab is looked up by name first, so loading again does not add a second Goal
                 ' Seek tab.
                 If FindTabPageByName(TAB_MDGeneral, "TAB_GoalSeekControl") Is Nothing Then
-                    Dim NewGsc As New AFTTabPage() With {
+                    Dim NewGsc As New RENVEVIATabPage() With {
                         .Name = "TAB_GoalSeekControl",
                         .Text = "Goal Seek and Control",
                         .Tag = CommonStrings.ToSTR(0),
@@ -232,7 +232,7 @@ Partial Class ModelData_Form
             If MDPref.IncludeBillOfMaterials = 1 Then
                 ' Same duplicate guard as above, for the Bill of Materials tab.
                 If FindTabPageByName(TAB_MDGeneral, "TAB_BillOfMaterials") Is Nothing Then
-                    Dim newBOMTab As New AFTTabPage() With {
+                    Dim newBOMTab As New RENVEVIATabPage() With {
                         .Name = "TAB_BillOfMaterials",
                         .Text = "Bill of Materials",
                         .Tag = CommonStrings.ToSTR(0),

@@ -585,7 +585,7 @@ Partial Module ModelData_Mod
                             FORMInput.LST_JunctionTransientInput.Items.Add("")
                         End If
                         With FORMInput
-                            AddStringArrayToListBox_NotRENVEVIA(.LST_JunctionTransientInput, TransientDataArray, True, False)
+                            AddStringArrayToListBox_NotAFT(.LST_JunctionTransientInput, TransientDataArray, True, False)
                         End With
                     End If
                 End If

@@ -233,7 +233,7 @@ Partial Module ModelData_Mod
             ' leaves the tab as it is.
             If ComponentData.MDPref.ShowDesignAlerts = 1 And Not IsAlreadyThere Then
                 With FORMInput.TAB_MDJunctions
-                    Dim NP As New AFTTabPage
+                    Dim NP As New RENVEVIATabPage
                     With NP
                         .Name = "Junction_Design_Alerts"
                         .Text = "Design Alerts"

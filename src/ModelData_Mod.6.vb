@@ -63,10 +63,10 @@ Partial Module ModelData_Mod
 		End If
 
 		If GSCEnabled And Not TimpTab Then
-			Dim TB As AFTTab
-			Dim TP As AFTTabPage
+			Dim TB As RENVEVIATab
+			Dim TP As RENVEVIATabPage
 			TB = FORMInput.TAB_MDGeneral
-			TP = New AFTTabPage
+			TP = New RENVEVIATabPage
 
 			With TP
 				.Name = "TAB_GoalSeekControl"

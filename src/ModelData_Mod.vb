@@ -250,7 +250,7 @@ Partial Module ModelData_Mod
                                 FORMInput.LST_JctRawData.Items.Add(pumpmsg)
                                 With RawDataManager(RawDataFileNum)
                                     pumpmsg = .DataList(1, False, sepTypeEnum.sepTypeTab, True, False, True)
-                                    AddStringArrayToListBox_NotRENVEVIA(FORMInput.LST_JctRawData, pumpmsg, True, False)
+                                    AddStringArrayToListBox_NotAFT(FORMInput.LST_JctRawData, pumpmsg, True, False)
                                 End With
                                 FORMInput.LST_JctRawData.Items.Add("")
                             Case 2
@@ -377,7 +377,7 @@ Partial Module ModelData_Mod
                                 FORMInput.LST_JctRawData.Items.Add(pumpmsg)
                                 With RawDataManager(RawDataFileNum)
                                     pumpmsg = .DataList(0, False, sepTypeEnum.sepTypeTab, True, False, True)
-                                    AddStringArrayToListBox_NotRENVEVIA(FORMInput.LST_JctRawData, pumpmsg, True, False)
+                                    AddStringArrayToListBox_NotAFT(FORMInput.LST_JctRawData, pumpmsg, True, False)
                                 End With
                                 FORMInput.LST_JctRawData.Items.Add("")
                         End Select

@@ -1528,7 +1528,7 @@ NextNode:
         '     If it is reduced, true assuming that in preV7 we decided to set the diameter of the tee
         'If workspace was post v7
         'If it is isometric then isometric tees (the only kind) are fine
-        Dim IsWorkSpaceIsometric As Boolean = (FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric)
+        Dim IsWorkSpaceIsometric As Boolean = (FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric)
         ' Only tees set to automatic layout are compared against the workspace drawing style.
         Return (JctObj(JctIndex).JctType = zJunctionType.typeTeeWye) AndAlso
                 ((JctObj(JctIndex).JTeeWye.DiagramArrangementMode = TeeWyeDiagramArrangementEnum.AutomaticLayout) AndAlso

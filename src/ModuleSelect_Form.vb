@@ -150,11 +150,11 @@ Friend Class ModuleSelect_Form
                         ' After "Yes", under token or network-key protection, the user is told the
                         ' licences stay held until the application exits.
                         strbuild.Clear()
-                        strbuild.Append(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module tokens cannot be released until you exit")).Append(" ").Append(RENVEVIAAppName).Append(".")
+                        strbuild.Append(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module tokens cannot be released until you exit")).Append(" ").Append(AFTAppName).Append(".")
                         ShowMessage(strbuild, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                     ElseIf ProtectionMode = protectmodeEnum.protectmodeNetworkKey Then
                         strbuild.Clear()
-                        strbuild.Append(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module licenses cannot be released until you exit")).Append(" ").Append(RENVEVIAAppName).Append(".")
+                        strbuild.Append(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module licenses cannot be released until you exit")).Append(" ").Append(AFTAppName).Append(".")
                         ShowMessage(strbuild, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                     End If
 
@@ -396,7 +396,7 @@ Friend Class ModuleSelect_Form
 		CommonControls.SetFonts(Me)
         LoadFlag = True
 
-        FRM_Modules.Text = RENVEVIAAppName & " Modules"
+        FRM_Modules.Text = AFTAppName & " Modules"
 
         LBL_GSC.Visible = False
         LBL_XTS.Visible = False
@@ -455,7 +455,7 @@ Friend Class ModuleSelect_Form
     ''' </summary>
     Friend Sub ShowFromStart()
         FormUsageType = formusageEnum.formusageShowFromStart
-        Me.Text = Me.Text & " - " & RENVEVIAAppName
+        Me.Text = Me.Text & " - " & AFTAppName
         LoadModuleStartData()
         ShowModulesAtStartupOriginalValue = CBool(CHK_AlwaysShow.CheckState)
         CommonControls.SetFormHeight(Me, CHK_AlwaysShow, 10)

@@ -76,13 +76,13 @@ Public Class NewVersionWelcome
 
         Select Case GetAppNumber(AppName)
             Case ProductID.Fathom
-                Icon = My.Resources.RENVEVIA_Fathom_64x64_ico
+                Icon = My.Resources.AFT_Fathom_64x64_ico
             Case ProductID.Arrow
-                Icon = My.Resources.RENVEVIA_Arrow_64x64_ico
+                Icon = My.Resources.AFT_Arrow_64x64_ico
             Case ProductID.Impulse
-                Icon = My.Resources.RENVEVIA_Impulse_64x64_ico
+                Icon = My.Resources.AFT_Impulse_64x64_ico
             Case ProductID.xStream
-                Icon = My.Resources.RENVEVIA_XStream_64x64_ico
+                Icon = My.Resources.AFT_XStream_64x64_ico
         End Select
 
         Text = "New Version Features"
@@ -97,17 +97,17 @@ Public Class NewVersionWelcome
         AppName = ""
         Select Case GetAppNumber(AppName)
             Case ProductID.Fathom
-                Banner.Image = My.Resources.RENVEVIA_Welcome_Fathom
-                CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", RENVEVIAAppName)
+                Banner.Image = My.Resources.AFT_Welcome_Fathom
+                CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", AFTAppName)
             Case ProductID.Arrow
-                Banner.Image = My.Resources.RENVEVIA_Welcome_Arrow
-                CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", RENVEVIAAppName)
+                Banner.Image = My.Resources.AFT_Welcome_Arrow
+                CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", AFTAppName)
             Case ProductID.Impulse
-                Banner.Image = My.Resources.RENVEVIA_Welcome_Impulse
-                CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", RENVEVIAAppName)
+                Banner.Image = My.Resources.AFT_Welcome_Impulse
+                CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", AFTAppName)
             Case ProductID.xStream
-                Banner.Image = My.Resources.RENVEVIA_Welcome_xStream
-                CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", RENVEVIAAppName)
+                Banner.Image = My.Resources.AFT_Welcome_xStream
+                CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", AFTAppName)
         End Select
 
 

@@ -24,14 +24,14 @@ Partial Class NominalDiameter_Form
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents CMB_InnerDiameterUnits As SelteVel
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Geometry As AFTComboBox
-    Public WithEvents CMB_Type As AFTComboBox
-    Public WithEvents CMB_Size As AFTComboBox
+    Public WithEvents CMB_Geometry As RENVEVIAComboBox
+    Public WithEvents CMB_Type As RENVEVIAComboBox
+    Public WithEvents CMB_Size As RENVEVIAComboBox
     Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
     Public WithEvents CMB_NonCylinder2Units As SelteVel
     Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
     Public WithEvents CMB_NonCylinder1Units As SelteVel
-    Public WithEvents CMB_Material As AFTComboBox
+    Public WithEvents CMB_Material As RENVEVIAComboBox
     Public WithEvents LBL_Flange As System.Windows.Forms.Label
     Public WithEvents LBL_InnerDiameter As System.Windows.Forms.Label
     Public WithEvents LBL_Geometry As System.Windows.Forms.Label
@@ -52,14 +52,14 @@ Partial Class NominalDiameter_Form
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.CMB_InnerDiameterUnits = New CodeBase.SelteVel()
         Me.TXT_InnerDiameter = New System.Windows.Forms.TextBox()
-        Me.CMB_Geometry = New CodeBase.AFTComboBox()
-        Me.CMB_Type = New CodeBase.AFTComboBox()
-        Me.CMB_Size = New CodeBase.AFTComboBox()
+        Me.CMB_Geometry = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Type = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Size = New CodeBase.RENVEVIAComboBox()
         Me.TXT_NonCylinder2 = New System.Windows.Forms.TextBox()
         Me.CMB_NonCylinder2Units = New CodeBase.SelteVel()
         Me.TXT_NonCylinder1 = New System.Windows.Forms.TextBox()
         Me.CMB_NonCylinder1Units = New CodeBase.SelteVel()
-        Me.CMB_Material = New CodeBase.AFTComboBox()
+        Me.CMB_Material = New CodeBase.RENVEVIAComboBox()
         Me.LBL_Flange = New System.Windows.Forms.Label()
         Me.LBL_InnerDiameter = New System.Windows.Forms.Label()
         Me.LBL_Geometry = New System.Windows.Forms.Label()

@@ -116,12 +116,12 @@ ErrHandler:
         If MaterialID > 0 Then
             With CMB_Geometry
                 .BindStart()
-                .AFTListAdd(GeometryText(ComponentData.PipeMaterialList(MaterialID).Geometry), ComponentData.PipeMaterialList(MaterialID).Geometry)
+                .RENVEVIAListAdd(GeometryText(ComponentData.PipeMaterialList(MaterialID).Geometry), ComponentData.PipeMaterialList(MaterialID).Geometry)
                 .BindEnd()
                 ' Selecting the geometry raises CMB_Geometry_SelectedIndexChanged, which clears
                 ' both non-cylinder text boxes. It has to run before the size and type are loaded
                 ' below, or it would wipe the values they fill in.
-                .SelectedItem = CMB_Geometry.AFTList(0)
+                .SelectedItem = CMB_Geometry.RENVEVIAList(0)
             End With
         End If
         If mvarFormUsageType = formusageEnum.formusageDiameter Then
@@ -134,14 +134,14 @@ ErrHandler:
             CMB_InnerDiameterUnits.BindEnd()
             Load_User_PipeSizes()
             newitem = 0
-            If CMB_Size.AFTList.Count > 0 Then
+            If CMB_Size.RENVEVIAList.Count > 0 Then
                 ' Setting the size raises CMB_Size_SelectedIndexChanged, which reloads the type
                 ' list and picks a default type.
-                CMB_Size.SelectedItem = CMB_Size.AFTList(0)
+                CMB_Size.SelectedItem = CMB_Size.RENVEVIAList(0)
             Else
                 newitem = -1
             End If
-            If (CMB_Type.AFTList.Count > 0) Then
+            If (CMB_Type.RENVEVIAList.Count > 0) Then
                 ' Called directly so the diameter fields are refilled from the selected type even
                 ' if no type change event was raised.
                 CMB_Type_SelectedIndexChanged(CMB_Type, New System.EventArgs())
@@ -178,7 +178,7 @@ ErrHandler:
 		If MaterialID > 0 Then
 			With ComponentData.PipeMaterialList(MaterialID)
 				For i = 1 To .NumSizes
-                    CMB_Size.AFTListAdd(.PipeSize(i).Name, i)
+                    CMB_Size.RENVEVIAListAdd(.PipeSize(i).Name, i)
                 Next i
 			End With
 		End If
@@ -293,14 +293,14 @@ ErrHandler:
             If .SelectedItem Is Nothing And CMB_Material.Text = "Steel - ANSI" Then
                 newitem = CommonControls.Find_ComboBox_ListIndex(CMB_Type, "STD", True, False)
                 If newitem >= 0 Then
-                    .SelectedItem = .AFTList(newitem)
+                    .SelectedItem = .RENVEVIAList(newitem)
                 End If
             End If
 
             ' Fallback when no type is selected after the reload. An empty list leaves the type
             ' unselected.
-            If .SelectedItem Is Nothing And .AFTList.Count > 0 Then
-                .SelectedItem = .AFTList(0)
+            If .SelectedItem Is Nothing And .RENVEVIAList.Count > 0 Then
+                .SelectedItem = .RENVEVIAList(0)
             End If
         End With
 		Exit Sub
@@ -340,7 +340,7 @@ ErrHandler:
             ' When the library unit is not in the standard list, it is added as a custom entry and
             ' selected again.
             If Not Success Then
-                CMB_InnerDiameterUnits.AFTListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
+                CMB_InnerDiameterUnits.RENVEVIAListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
                 Success = CommonControls.Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, SelectedType.IDUnits, False, False, False)
                 ' Rewritten after the unit change in case the unit change ran the conversion
                 ' handler on the text, so the library value is shown as stored.
@@ -353,7 +353,7 @@ ErrHandler:
                     Units_Mod.Load_Diameter_Units(CMB_NonCylinder1Units)
                     Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder1Units, SelectedType.NonCylinder1Units, False, False, False)
                     If Not Success Then
-                        CMB_NonCylinder1Units.AFTListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
+                        CMB_NonCylinder1Units.RENVEVIAListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
                         Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder1Units, SelectedType.NonCylinder1Units, False, False, False)
                         ' Rewritten after the unit change for the same reason as the inner
                         ' diameter.
@@ -363,7 +363,7 @@ ErrHandler:
                     Units_Mod.Load_Diameter_Units(CMB_NonCylinder2Units)
                     Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder2Units, SelectedType.NonCylinder2Units, False, False, False)
                     If Not Success Then
-                        CMB_NonCylinder2Units.AFTListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
+                        CMB_NonCylinder2Units.RENVEVIAListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
                         Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder2Units, SelectedType.NonCylinder2Units, False, False, False)
                         TXT_NonCylinder2.Text = ToSTR(SelectedType.NonCylinder2)
                     End If
@@ -375,7 +375,7 @@ ErrHandler:
                     Units_Mod.Load_Area_Units(CMB_NonCylinder1Units)
                     Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder1Units, SelectedType.NonCylinder1Units, False, False, False)
                     If Not Success Then
-                        CMB_NonCylinder1Units.AFTListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
+                        CMB_NonCylinder1Units.RENVEVIAListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
                         Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder1Units, SelectedType.NonCylinder1Units, False, False, False)
                         TXT_NonCylinder1.Text = ToSTR(SelectedType.NonCylinder1)
                     End If
@@ -383,7 +383,7 @@ ErrHandler:
                     Units_Mod.Load_Diameter_Units(CMB_NonCylinder2Units)
                     Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder2Units, SelectedType.NonCylinder2Units, False, False, False)
                     If Not Success Then
-                        CMB_NonCylinder2Units.AFTListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
+                        CMB_NonCylinder2Units.RENVEVIAListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
                         Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder2Units, SelectedType.NonCylinder2Units, False, False, False)
                         TXT_NonCylinder2.Text = ToSTR(SelectedType.NonCylinder2)
                     End If
@@ -393,7 +393,7 @@ ErrHandler:
                     Units_Mod.Load_Diameter_Units(CMB_NonCylinder1Units)
                     Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder1Units, SelectedType.NonCylinder1Units, False, False, False)
                     If Not Success Then
-                        CMB_NonCylinder1Units.AFTListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
+                        CMB_NonCylinder1Units.RENVEVIAListAdd(GetCustomDisplayUnit(ComponentData.eDataTypes.et_AbsolutePressure, SelectedType.IDUnits), SelectedType.IDUnits, -1)
                         Success = CommonControls.Change_ComboBox_ListIndex(CMB_NonCylinder1Units, SelectedType.NonCylinder1Units, False, False, False)
                         TXT_NonCylinder1.Text = ToSTR(SelectedType.NonCylinder1)
                     End If
@@ -514,13 +514,13 @@ ErrHandler:  'This procedure updates the hydraulic diameter text box.
             If MaterialID > 0 And SizeID > 0 Then
                 With ComponentData.PipeMaterialList(MaterialID).PipeSize(SizeID)
                     For i = 1 To .NumTypes
-                        CMB_Type.AFTListAdd(.PipeType(i).Name, i)
+                        CMB_Type.RENVEVIAListAdd(.PipeType(i).Name, i)
                     Next i
                 End With
             End If
             CMB_Type.BindEnd()
             ' An empty type list shows a message and leaves CMB_Type with nothing selected.
-            If CMB_Type.AFTList.Count = 0 Then
+            If CMB_Type.RENVEVIAList.Count = 0 Then
                 errstr = "Could not find specified custom pipe material size and type in user data file."
                 ShowMessage(errstr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing, 0)
                 Exit Sub

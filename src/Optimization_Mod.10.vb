@@ -1,6 +1,4 @@
 Partial Module Optimization_Mod
-    Private ConstraintType() As Integer
-    Private ConstraintInputUserUnits() As String
     ''' <summary>
     ''' Every listed type sets ReturnValue from network results in the user's units; ReturnStatus
     ''' and the normalized multiplier are then derived from it and ConstraintInputValue.

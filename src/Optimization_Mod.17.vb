@@ -202,7 +202,7 @@ Partial Module Optimization_Mod
         End If
     End Sub
 
-    Friend Sub LoadPipeSizeRangeList(ByRef SourceControl As RENVEVIAClasses.RENVEVIAListBox)
+    Friend Sub LoadPipeSizeRangeList(ByRef SourceControl As RENVEVIAListBox)
         Dim i, NumPipeSizeRanges As Integer
 
         'Load  Pipe Sizing tables in list
@@ -218,7 +218,7 @@ Partial Module Optimization_Mod
         SourceControl.SelectedIndex = -1
 
     End Sub
-    Friend Sub LoadPumpList(ByRef SourceControl As RENVEVIAClasses.RENVEVIAListBox)
+    Friend Sub LoadPumpList(ByRef SourceControl As RENVEVIAListBox)
         Dim i, NumPumpLists As Integer
 
         SourceControl.BindStart()
@@ -231,7 +231,7 @@ Partial Module Optimization_Mod
         SourceControl.SelectedIndex = -1
 
     End Sub
-    Friend Sub LoadCVList(ByRef SourceControl As RENVEVIAClasses.RENVEVIAListBox)
+    Friend Sub LoadCVList(ByRef SourceControl As RENVEVIAListBox)
         Dim i, NumCVLists As Integer
 
         SourceControl.BindStart()
@@ -244,7 +244,7 @@ Partial Module Optimization_Mod
         SourceControl.SelectedIndex = -1
 
     End Sub
-    Friend Sub LoadPipeLinkList(ByRef SourceControl As RENVEVIAClasses.RENVEVIAComboBox)
+    Friend Sub LoadPipeLinkList(ByRef SourceControl As RENVEVIAComboBox)
         Dim i, PIndex, NumLinked As Integer
         Dim LinkedObjects() As Integer
 
@@ -281,7 +281,7 @@ Partial Module Optimization_Mod
 
         Next i
     End Sub
-    Friend Sub LoadPumpLinkList(ByRef SourceControl As RENVEVIAClasses.RENVEVIAComboBox)
+    Friend Sub LoadPumpLinkList(ByRef SourceControl As RENVEVIAComboBox)
         Dim LinkedObjects() As Integer
         Dim i, JIndex, NumLinked As Integer
 
@@ -317,7 +317,7 @@ Partial Module Optimization_Mod
 
 
     End Sub
-    Friend Sub LoadCVLinkList(ByRef SourceControl As RENVEVIAClasses.RENVEVIAComboBox)
+    Friend Sub LoadCVLinkList(ByRef SourceControl As RENVEVIAComboBox)
         Dim i, JIndex, NumLinked As Integer
         Dim LinkedObjects() As Integer
 

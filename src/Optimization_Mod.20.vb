@@ -350,7 +350,7 @@ Partial Module Optimization_Mod
         ElseIf (NumberOfNoCostPipes > 0) Then
             With InfoForm
                 For v = 1 To NumberOfNoCostPipes
-                    .LST_Info.AFTListAdd(NoCostInfo(v))
+                    .LST_Info.RENVEVIAListAdd(NoCostInfo(v))
                 Next v
             End With
             Return Optimizer.SolverStatusEnum.Normal

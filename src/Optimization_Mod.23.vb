@@ -1,14 +1,13 @@
 Imports System.Runtime.InteropServices
 Imports Microsoft.VisualBasic.FileIO.FileSystem
 Imports ParametricDataDotNetStandard
-Imports Parametric
+Imports CodeBase.Parametric
 Imports System.Math
 Partial Module Optimization_Mod
 
 	Private IDISCR() As Integer
 	Private DISCRT() As Double
 	Private TotalNumberOfDiscretes As Integer
-	Private ConstraintInputValues() As Double
 	Private XSAV As Double
 	Private NXFD As Integer
 	Private OBJS As Double

@@ -11,7 +11,7 @@ Partial Module Optimization_Mod
     ''' case pipes are left out of both the list and the change; they follow their parent.
     ''' </summary>
     Friend Sub ChangeSizingAssignmentsOnPipesFromWorkspace(ByVal o As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim parentitem = CType(e.Item, RENVEVIABarButtonItem)
+        Dim parentitem = CType(e.Item, AFTBarButtonItem)
         Dim selectedpipes() As Integer = GetSelectedPipeTags()
         Dim costtuninggrp As String = GetSizingCostString(False)
         Dim NewSizingAssignment As String = ""
@@ -99,7 +99,7 @@ Partial Module Optimization_Mod
         If TypeOf o Is DevExpress.XtraBars.Bar Then
             CSGname = CType(o, DevExpress.XtraBars.Bar).Text
         Else
-            Dim parentitem = CType(e.Item, RENVEVIABarButtonItem)
+            Dim parentitem = CType(e.Item, AFTBarButtonItem)
             CSGname = parentitem.Text
         End If
         Dim NumGroups As Integer = WkspGroups.NumGroups
@@ -276,7 +276,7 @@ Partial Module Optimization_Mod
 
 
     Friend Sub SelectCommonSizeGroupFromWorkspace(ByVal o As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim parentitem = CType(e.Item, RENVEVIABarButtonItem)
+        Dim parentitem = CType(e.Item, AFTBarButtonItem)
         SelectCSGOnWorkspace(parentitem.UserData)
     End Sub
 

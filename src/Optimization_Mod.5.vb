@@ -141,21 +141,21 @@ Partial Module Optimization_Mod
                             ' The three blank lines separate this block from an earlier check only
                             ' when the list already has text.
                             For m = 1 To 3
-                                .LST_Info.AFTListAdd("")
+                                .LST_Info.RENVEVIAListAdd("")
                             Next
                         End If
 
                         .HelpTopic = HelpSource.HelpEnum.Common_Size_Group
-                        .LST_Info.AFTListAdd("There is an issue with the Common Size Groups for the following pipes.")
-                        .LST_Info.AFTListAdd("Please check the Common Size Group assignments in the Sizing Window.")
-                        .LST_Info.AFTListAdd(" ")
+                        .LST_Info.RENVEVIAListAdd("There is an issue with the Common Size Groups for the following pipes.")
+                        .LST_Info.RENVEVIAListAdd("Please check the Common Size Group assignments in the Sizing Window.")
+                        .LST_Info.RENVEVIAListAdd(" ")
 
                         For p = 1 To MaxPipeIndex
                             ' NumInvalid is indexed by pipe index, while the list is walked by
                             ' display row. PipeIndexFromRow must hold a valid index for every row
                             ' from 1 to MaxPipeIndex.
                             If NumInvalid(PipeIndexFromRow(p)) > 0 Then
-                                .LST_Info.AFTListAdd(PipeObj(PipeIndexFromRow(p)).NumberAndName(True, 1, False))
+                                .LST_Info.RENVEVIAListAdd(PipeObj(PipeIndexFromRow(p)).NumberAndName(True, 1, False))
                             End If
                         Next
                     End With    'myWindow
@@ -189,7 +189,7 @@ Partial Module Optimization_Mod
                     With MyWindow
                         If .LST_Info.Items.Count > 0 Then
                             For m = 1 To 3
-                                .LST_Info.AFTListAdd("")
+                                .LST_Info.RENVEVIAListAdd("")
                             Next
                         End If
 
@@ -200,14 +200,14 @@ Partial Module Optimization_Mod
                             .HelpTopic = HelpSource.HelpEnum.Pipe_Size_Range_Set_Definition
                         End If
 
-                        .LST_Info.AFTListAdd("These pipes do not have a candidate set assigned.")
-                        .LST_Info.AFTListAdd("The candidate set may have been renamed.")
-                        .LST_Info.AFTListAdd("Please assign each pipe to a new or existing candidate set.")
-                        .LST_Info.AFTListAdd(" ")
+                        .LST_Info.RENVEVIAListAdd("These pipes do not have a candidate set assigned.")
+                        .LST_Info.RENVEVIAListAdd("The candidate set may have been renamed.")
+                        .LST_Info.RENVEVIAListAdd("Please assign each pipe to a new or existing candidate set.")
+                        .LST_Info.RENVEVIAListAdd(" ")
 
                         For p = 1 To MaxPipeIndex
                             If NumInvalid(PipeIndexFromRow(p)) > 0 Then
-                                .LST_Info.AFTListAdd(PipeObj(PipeIndexFromRow(p)).NumberAndName(True, 1, False))
+                                .LST_Info.RENVEVIAListAdd(PipeObj(PipeIndexFromRow(p)).NumberAndName(True, 1, False))
                             End If
                         Next
                     End With    'mywindow
@@ -292,9 +292,9 @@ Partial Module Optimization_Mod
                         Next p
 
                         If IncludesMaterialError = True Or (IncludesMaterialError = False And SetProblemType = 1) Then
-                            .LST_Info.AFTListAdd("These pipes have a different material than their assigned candidate set:")
+                            .LST_Info.RENVEVIAListAdd("These pipes have a different material than their assigned candidate set:")
                         ElseIf SetProblemType = 2 Then
-                            .LST_Info.AFTListAdd("These pipes have a size and type that is not within their candidate set's range:")
+                            .LST_Info.RENVEVIAListAdd("These pipes have a size and type that is not within their candidate set's range:")
                         End If
 
                         'Another display for size and material problems
@@ -303,22 +303,22 @@ Partial Module Optimization_Mod
                         For Each SetItem As KeyValuePair(Of Integer, Integer) In CandSetPipeList
                             If IncludesMaterialError = True AndAlso SetItem.Value = 2 Then
                                 If TypeHeaderDisplayed = False Then
-                                    .LST_Info.AFTListAdd("")
-                                    .LST_Info.AFTListAdd("These pipes have a size and type that is not within their candidate set's range:")
+                                    .LST_Info.RENVEVIAListAdd("")
+                                    .LST_Info.RENVEVIAListAdd("These pipes have a size and type that is not within their candidate set's range:")
                                     TypeHeaderDisplayed = True
                                 End If
                             End If
 
-                            .LST_Info.AFTListAdd(PipeObj(SetItem.Key).NumberAndName(True, 1, False))
+                            .LST_Info.RENVEVIAListAdd(PipeObj(SetItem.Key).NumberAndName(True, 1, False))
 
                         Next
 
                         'Ask the user if they want the closest equivalent candSet MST
                         If ShowInfoForm = True Then
 
-                            .LST_Info.AFTListAdd("")
-                            .LST_Info.AFTListAdd("Would you like " + AFTAppName + " to automatically change the invalid material, size, and types to the closest")
-                            .LST_Info.AFTListAdd(" equivalent candidate set material, size, and type?")
+                            .LST_Info.RENVEVIAListAdd("")
+                            .LST_Info.RENVEVIAListAdd("Would you like " + AFTAppName + " to automatically change the invalid material, size, and types to the closest")
+                            .LST_Info.RENVEVIAListAdd(" equivalent candidate set material, size, and type?")
 
                             System.Windows.Forms.Cursor.Current = Cursors.Default
                             .Text = "Model Diagnostics"
@@ -371,7 +371,7 @@ Partial Module Optimization_Mod
                 With MyWindow
                     If .LST_Info.Items.Count > 0 Then
                         For m = 1 To 3
-                            .LST_Info.AFTListAdd("")
+                            .LST_Info.RENVEVIAListAdd("")
                         Next
                     End If
 
@@ -379,16 +379,16 @@ Partial Module Optimization_Mod
                         .HelpTopic = HelpSource.HelpEnum.Using_Cost_Databases
                     End If
 
-                    .LST_Info.AFTListAdd("These junctions are set to have their cost calculated")
-                    .LST_Info.AFTListAdd("but are not part of the Custom Junction Library.")
-                    .LST_Info.AFTListAdd("Only items in the Custom Component Library can have")
-                    .LST_Info.AFTListAdd("costs calculated. Please choose an item from the")
-                    .LST_Info.AFTListAdd("Custom Junction Library or choose Do Not Calculate")
-                    .LST_Info.AFTListAdd("Costs for each of these junctions.")
-                    .LST_Info.AFTListAdd(" ")
+                    .LST_Info.RENVEVIAListAdd("These junctions are set to have their cost calculated")
+                    .LST_Info.RENVEVIAListAdd("but are not part of the Custom Junction Library.")
+                    .LST_Info.RENVEVIAListAdd("Only items in the Custom Component Library can have")
+                    .LST_Info.RENVEVIAListAdd("costs calculated. Please choose an item from the")
+                    .LST_Info.RENVEVIAListAdd("Custom Junction Library or choose Do Not Calculate")
+                    .LST_Info.RENVEVIAListAdd("Costs for each of these junctions.")
+                    .LST_Info.RENVEVIAListAdd(" ")
                     For J = 1 To MaxJctIndex
                         If NumInvalidJcts(JctIndexFromRow(J)) > 0 Then
-                            .LST_Info.AFTListAdd(JctObj(JctIndexFromRow(J)).NumberAndName(True, 1, False))
+                            .LST_Info.RENVEVIAListAdd(JctObj(JctIndexFromRow(J)).NumberAndName(True, 1, False))
                         End If
 
                     Next J
@@ -471,7 +471,7 @@ Partial Module Optimization_Mod
                         With MyWindow
                             If .LST_Info.Items.Count > 0 Then
                                 For m = 1 To 3
-                                    .LST_Info.AFTListAdd("")
+                                    .LST_Info.RENVEVIAListAdd("")
                                 Next
                             End If
 
@@ -479,12 +479,12 @@ Partial Module Optimization_Mod
                                 .HelpTopic = HelpSource.HelpEnum.Cost_Database_Overview
                             End If
 
-                            .LST_Info.AFTListAdd("There is no cost data for energy available. The optimization")
-                            .LST_Info.AFTListAdd("costs include operation, however there is no data to calculate")
-                            .LST_Info.AFTListAdd("the cost of power of the pumps. Please add energy costs to a")
-                            .LST_Info.AFTListAdd("cost library and then select the Energy Cost item for that")
-                            .LST_Info.AFTListAdd("library in the Library Manager.")
-                            .LST_Info.AFTListAdd(" ")
+                            .LST_Info.RENVEVIAListAdd("There is no cost data for energy available. The optimization")
+                            .LST_Info.RENVEVIAListAdd("costs include operation, however there is no data to calculate")
+                            .LST_Info.RENVEVIAListAdd("the cost of power of the pumps. Please add energy costs to a")
+                            .LST_Info.RENVEVIAListAdd("cost library and then select the Energy Cost item for that")
+                            .LST_Info.RENVEVIAListAdd("library in the Library Manager.")
+                            .LST_Info.RENVEVIAListAdd(" ")
                         End With    'MyWindow
                         CheckModelSetup = CheckModelSetup + 4
                     End If
@@ -523,18 +523,18 @@ Partial Module Optimization_Mod
                     With MyWindow
                         If .LST_Info.Items.Count > 0 Then
                             For m = 1 To 3
-                                .LST_Info.AFTListAdd("")
+                                .LST_Info.RENVEVIAListAdd("")
                             Next
                         End If
-                        .LST_Info.AFTListAdd("These pipes are linked as a dependent design case, however,")
-                        .LST_Info.AFTListAdd("the pipe to which they are linked does not have the same data.")
-                        .LST_Info.AFTListAdd("Please examine the data and ensure the pipes are")
-                        .LST_Info.AFTListAdd("the same.")
-                        .LST_Info.AFTListAdd(" ")
+                        .LST_Info.RENVEVIAListAdd("These pipes are linked as a dependent design case, however,")
+                        .LST_Info.RENVEVIAListAdd("the pipe to which they are linked does not have the same data.")
+                        .LST_Info.RENVEVIAListAdd("Please examine the data and ensure the pipes are")
+                        .LST_Info.RENVEVIAListAdd("the same.")
+                        .LST_Info.RENVEVIAListAdd(" ")
 
                         For p = 1 To MaxPipeIndex
                             If NumInvalid(PipeIndexFromRow(p)) > 0 Then
-                                .LST_Info.AFTListAdd(PipeObj(PipeIndexFromRow(p)).NumberAndName(True, 1, False))
+                                .LST_Info.RENVEVIAListAdd(PipeObj(PipeIndexFromRow(p)).NumberAndName(True, 1, False))
                             End If
                         Next
                     End With    '
@@ -604,22 +604,22 @@ Partial Module Optimization_Mod
                         With MyWindow
                             If .LST_Info.Items.Count > 0 Then
                                 For m = 1 To 3
-                                    .LST_Info.AFTListAdd("")
+                                    .LST_Info.RENVEVIAListAdd("")
                                 Next
                             End If
-                            .LST_Info.AFTListAdd("These junctions are in a dependent design case, however,")
-                            .LST_Info.AFTListAdd("one of the following problems exists: 1) The junction types")
-                            .LST_Info.AFTListAdd("are not the same, 2) The usage fraction for pumps is greater")
-                            .LST_Info.AFTListAdd("than one, or 3) Cost information is requested for the")
-                            .LST_Info.AFTListAdd("junctions in both the Dependent Design Case and the Primary")
-                            .LST_Info.AFTListAdd("Design Case.")
-                            .LST_Info.AFTListAdd(" ")
-                            .LST_Info.AFTListAdd("Please examine the data and correct the problems.")
-                            .LST_Info.AFTListAdd(" ")
+                            .LST_Info.RENVEVIAListAdd("These junctions are in a dependent design case, however,")
+                            .LST_Info.RENVEVIAListAdd("one of the following problems exists: 1) The junction types")
+                            .LST_Info.RENVEVIAListAdd("are not the same, 2) The usage fraction for pumps is greater")
+                            .LST_Info.RENVEVIAListAdd("than one, or 3) Cost information is requested for the")
+                            .LST_Info.RENVEVIAListAdd("junctions in both the Dependent Design Case and the Primary")
+                            .LST_Info.RENVEVIAListAdd("Design Case.")
+                            .LST_Info.RENVEVIAListAdd(" ")
+                            .LST_Info.RENVEVIAListAdd("Please examine the data and correct the problems.")
+                            .LST_Info.RENVEVIAListAdd(" ")
 
                             For J = 1 To MaxJctIndex
                                 If NumInvalidJcts(JctIndexFromRow(J)) > 0 Then
-                                    .LST_Info.AFTListAdd(JctObj(JctIndexFromRow(J)).NumberAndName(True, 1, False))
+                                    .LST_Info.RENVEVIAListAdd(JctObj(JctIndexFromRow(J)).NumberAndName(True, 1, False))
                                 End If
                             Next
                         End With    '
@@ -703,7 +703,7 @@ Partial Module Optimization_Mod
                 With MyWindow
                     If .LST_Info.Items.Count > 0 Then
                         For m = 1 To 3
-                            .LST_Info.AFTListAdd("")
+                            .LST_Info.RENVEVIAListAdd("")
                         Next
                     End If
 
@@ -711,16 +711,16 @@ Partial Module Optimization_Mod
                         .HelpTopic = HelpSource.HelpEnum.Maximum_Cost_Group
                     End If
 
-                    .LST_Info.AFTListAdd("These junctions are set to have their cost calculated")
-                    .LST_Info.AFTListAdd("based on a group. However, the group specified does not")
-                    .LST_Info.AFTListAdd("exist or is not valid or the junction is not a member")
-                    .LST_Info.AFTListAdd("of the group. Please choose a valid group")
-                    .LST_Info.AFTListAdd("on the Size/Cost Assignments panel in the Sizing Window")
-                    .LST_Info.AFTListAdd("for each of these junctions.")
-                    .LST_Info.AFTListAdd(" ")
+                    .LST_Info.RENVEVIAListAdd("These junctions are set to have their cost calculated")
+                    .LST_Info.RENVEVIAListAdd("based on a group. However, the group specified does not")
+                    .LST_Info.RENVEVIAListAdd("exist or is not valid or the junction is not a member")
+                    .LST_Info.RENVEVIAListAdd("of the group. Please choose a valid group")
+                    .LST_Info.RENVEVIAListAdd("on the Size/Cost Assignments panel in the Sizing Window")
+                    .LST_Info.RENVEVIAListAdd("for each of these junctions.")
+                    .LST_Info.RENVEVIAListAdd(" ")
                     For J = 1 To MaxJctIndex
                         If NumInvalidJcts(JctIndexFromRow(J)) > 0 Then
-                            .LST_Info.AFTListAdd(JctObj(JctIndexFromRow(J)).NumberAndName(True, 1, False))
+                            .LST_Info.RENVEVIAListAdd(JctObj(JctIndexFromRow(J)).NumberAndName(True, 1, False))
                         End If
 
                     Next J
@@ -816,7 +816,7 @@ Partial Module Optimization_Mod
                 With MyWindow
                     If .LST_Info.Items.Count > 0 Then
                         For m = 1 To 3
-                            .LST_Info.AFTListAdd("")
+                            .LST_Info.RENVEVIAListAdd("")
                         Next
                     End If
 
@@ -824,15 +824,15 @@ Partial Module Optimization_Mod
                         .HelpTopic = HelpSource.HelpEnum.Maximum_Cost_Group
                     End If
 
-                    .LST_Info.AFTListAdd("The junctions in these groups do not all specify the")
-                    .LST_Info.AFTListAdd("same cost group dependency. Please choose the same")
-                    .LST_Info.AFTListAdd("group on the Size/Cost Assignments panel on the Sizing")
-                    .LST_Info.AFTListAdd("Window for each of the junctions in the group.")
-                    .LST_Info.AFTListAdd(" ")
+                    .LST_Info.RENVEVIAListAdd("The junctions in these groups do not all specify the")
+                    .LST_Info.RENVEVIAListAdd("same cost group dependency. Please choose the same")
+                    .LST_Info.RENVEVIAListAdd("group on the Size/Cost Assignments panel on the Sizing")
+                    .LST_Info.RENVEVIAListAdd("Window for each of the junctions in the group.")
+                    .LST_Info.RENVEVIAListAdd(" ")
 
                     For p = 1 To ComponentData.WkspGroups.NumGroups
                         If GroupIndex(p) > 0 Then
-                            .LST_Info.AFTListAdd(ComponentData.WkspGroups(p).GroupName)
+                            .LST_Info.RENVEVIAListAdd(ComponentData.WkspGroups(p).GroupName)
                         End If
                     Next p
                 End With    'mywindow
@@ -867,7 +867,7 @@ Partial Module Optimization_Mod
             ' Element 0 stays empty, so ErrStrings(1) holds the first list line and the array has
             ' Count + 1 elements.
             For J = 0 To MyWindow.LST_Info.Items.Count - 1
-                ErrStrings(J + 1) = MyWindow.LST_Info.AFTList(J).Name
+                ErrStrings(J + 1) = MyWindow.LST_Info.RENVEVIAList(J).Name
             Next
 
         End If

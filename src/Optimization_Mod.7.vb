@@ -521,7 +521,7 @@ Partial Module Optimization_Mod
                 End If
 
                 .LST_Info.RENVEVIAListAdd("The following control valves do not have a design requirement on minimum dP, ")
-                .LST_Info.RENVEVIAListAdd("or do not have a design requirement on maximum Cv or Open Percentage. " & RENVEVIAAppName & " will")
+                .LST_Info.RENVEVIAListAdd("or do not have a design requirement on maximum Cv or Open Percentage. " & AFTAppName & " will")
                 .LST_Info.RENVEVIAListAdd("allow these valves to operate at a condition to maintain control, even if")
                 .LST_Info.RENVEVIAListAdd("the control valve has to add pressure (negative dP). A design requirement should")
                 .LST_Info.RENVEVIAListAdd("be added to avoid allowing this condition to exist as a final sizing")
@@ -598,7 +598,7 @@ Partial Module Optimization_Mod
                     Next CvIndex
                 End If
                 .LST_Info.RENVEVIAListAdd("The following check valves do not have a design requirement on minimum flow set in")
-                .LST_Info.RENVEVIAListAdd("the upstream or downstream pipe. " & RENVEVIAAppName & " will permit reverse flow through")
+                .LST_Info.RENVEVIAListAdd("the upstream or downstream pipe. " & AFTAppName & " will permit reverse flow through")
                 .LST_Info.RENVEVIAListAdd("these valves during the automated sizing. A design requirement should be added")
                 .LST_Info.RENVEVIAListAdd("to the upstream or downstream pipe to avoid allowing this condition to")
                 .LST_Info.RENVEVIAListAdd("exist as a final sized solution. Define a design requirement on the Design ")
@@ -670,7 +670,7 @@ Partial Module Optimization_Mod
                 End If
 
                 .LST_Info.RENVEVIAListAdd("The following relief valves do not have a design requirement on maximum pressure")
-                .LST_Info.RENVEVIAListAdd("set in the upstream pipe. " & RENVEVIAAppName & " will permit the pressure upstream of these")
+                .LST_Info.RENVEVIAListAdd("set in the upstream pipe. " & AFTAppName & " will permit the pressure upstream of these")
                 .LST_Info.RENVEVIAListAdd("valves to be greater than the cracking pressure during the automated sizing.")
                 .LST_Info.RENVEVIAListAdd("A design requirement should be added to the upstream pipe to avoid allowing")
                 .LST_Info.RENVEVIAListAdd("this condition to exist as a final sized solution. Choose the Design Requirements panel")
@@ -747,7 +747,7 @@ Partial Module Optimization_Mod
                     Next CvIndex
                 End If
                 .LST_Info.RENVEVIAListAdd("The following sprays have the No Inflow special condition and do not have a design requirement ")
-                .LST_Info.RENVEVIAListAdd("on minimum flow set in the upstream or downstream pipe. " & RENVEVIAAppName & " will permit ")
+                .LST_Info.RENVEVIAListAdd("on minimum flow set in the upstream or downstream pipe. " & AFTAppName & " will permit ")
                 .LST_Info.RENVEVIAListAdd("reverse flow through these sprays during the automated sizing. A design requirement should be ")
                 .LST_Info.RENVEVIAListAdd("added to the upstream or downstream pipe to avoid allowing this condition to")
                 .LST_Info.RENVEVIAListAdd("exist as a final sized solution. Define a design requirement on the Design ")

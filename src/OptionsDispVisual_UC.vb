@@ -177,7 +177,7 @@ Friend Class OptionsDispVisual_UC
     '*********************************************************************************************
     Private Sub CMB_ToolboxStyle_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_ToolboxStyle.SelectedIndexChanged
         If Not LoadFlag Then
-            FORMMenus.WorkspaceToolBarStyle = CType(CMB_ToolboxStyle.RENVEVIAListSelectedValue(), RENVEVIAToolstripVisualStyle)
+            FORMMenus.WorkspaceToolBarStyle = CType(CMB_ToolboxStyle.RENVEVIAListSelectedValue(), AFTToolstripVisualStyle)
             ' The toolstrip style is applied at once, even when live preview is off; only
             ' SetStyles depends on the checkbox.
             FORMWorkspace.SetToolstripStyle()

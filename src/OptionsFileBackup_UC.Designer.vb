@@ -28,11 +28,11 @@ Partial Class OptionsFileBackup_UC
         Me.BTN_FileBackupLocation = New System.Windows.Forms.Button()
         Me.LBL_FileBackupLocation = New System.Windows.Forms.Label()
         Me.CHK_RecoveryFile = New System.Windows.Forms.CheckBox()
-        Me.CMB_RecoveryMinutes = New AFTComboBox()
+        Me.CMB_RecoveryMinutes = New RENVEVIAComboBox()
         Me.LBL_Recovery = New System.Windows.Forms.Label()
         Me.CHK_AutoSave = New System.Windows.Forms.CheckBox()
-        Me.CMB_NumBackups = New AFTComboBox()
-        Me.CMB_AutoSaveTime = New AFTComboBox()
+        Me.CMB_NumBackups = New RENVEVIAComboBox()
+        Me.CMB_AutoSaveTime = New RENVEVIAComboBox()
         Me.LBL_NumBackups = New System.Windows.Forms.Label()
         Me.LBL_Mins = New System.Windows.Forms.Label()
         Me.FRM_FileEncoding = New System.Windows.Forms.GroupBox()
@@ -257,15 +257,15 @@ Partial Class OptionsFileBackup_UC
 
     Public WithEvents FRA_Backups As System.Windows.Forms.GroupBox
     Public WithEvents CHK_AutoSave As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_NumBackups As AFTComboBox
-    Public WithEvents CMB_AutoSaveTime As AFTComboBox
+    Public WithEvents CMB_NumBackups As RENVEVIAComboBox
+    Public WithEvents CMB_AutoSaveTime As RENVEVIAComboBox
     Public WithEvents LBL_NumBackups As System.Windows.Forms.Label
     Public WithEvents LBL_Mins As System.Windows.Forms.Label
     Friend WithEvents FRM_FileEncoding As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_FileEndodingDefault As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_FileEncodingUnicode As System.Windows.Forms.RadioButton
     Public WithEvents CHK_RecoveryFile As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_RecoveryMinutes As AFTComboBox
+    Public WithEvents CMB_RecoveryMinutes As RENVEVIAComboBox
     Public WithEvents LBL_Recovery As System.Windows.Forms.Label
     Friend WithEvents BTN_FileBackupLocation As System.Windows.Forms.Button
     Public WithEvents LBL_FileBackupLocation As System.Windows.Forms.Label

@@ -17,7 +17,7 @@ Friend Class OptionsFileBackup_UC
             .BindStart()
             ' 0 to 10 backups gives 11 entries.
             For i = 0 To 10
-                Call .AFTListAdd(ToSTR(i), -1)
+                Call .RENVEVIAListAdd(ToSTR(i), -1)
             Next
             .BindEnd()
         End With
@@ -26,10 +26,10 @@ Friend Class OptionsFileBackup_UC
             .BindStart()
             ' Offers 1 to 9 minutes one by one, then 10 to 60 in steps of 5, giving 20 entries.
             For i = 1 To 9
-                Call .AFTListAdd(ToSTR(i), -1)
+                Call .RENVEVIAListAdd(ToSTR(i), -1)
             Next
             For i = 10 To 60 Step 5
-                Call .AFTListAdd(ToSTR(i), -1)
+                Call .RENVEVIAListAdd(ToSTR(i), -1)
             Next
             .BindEnd()
         End With
@@ -38,7 +38,7 @@ Friend Class OptionsFileBackup_UC
             .BindStart()
             ' 5 to 60 in steps of 5 gives 12 entries.
             For i = 5 To 60 Step 5
-                Call .AFTListAdd(ToSTR(i), -1)
+                Call .RENVEVIAListAdd(ToSTR(i), -1)
             Next
             .BindEnd()
         End With

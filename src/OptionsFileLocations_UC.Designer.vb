@@ -26,17 +26,17 @@ Partial Class OptionsFileLocations_UC
     Me.LBL_SelectOne = New System.Windows.Forms.Label()
     Me.BTN_BrowseFileLocations = New System.Windows.Forms.Button()
     Me.BTN_DeleteFileLocations = New System.Windows.Forms.Button()
-    Me.LST_DefaultFileLocations = New CodeBase.AFTListBox()
+    Me.LST_DefaultFileLocations = New CodeBase.RENVEVIAListBox()
     Me.FRM_DatabaseSearch = New System.Windows.Forms.GroupBox()
     Me.LBL_AllDatabases = New System.Windows.Forms.Label()
     Me.BTN_BrowseDatabase = New System.Windows.Forms.Button()
     Me.BTN_DeleteDatabase = New System.Windows.Forms.Button()
-    Me.LST_DatabaseLocations = New CodeBase.AFTListBox()
+    Me.LST_DatabaseLocations = New CodeBase.RENVEVIAListBox()
     Me.FRM_ConfigFileBackup = New System.Windows.Forms.GroupBox()
     Me.LBL_BackupFolders = New System.Windows.Forms.Label()
     Me.BTN_DeleteConfigFileLocations = New System.Windows.Forms.Button()
     Me.BTN_BrowseConfigFileLocations = New System.Windows.Forms.Button()
-    Me.LST_ConfigFileBackupLocations = New CodeBase.AFTListBox()
+    Me.LST_ConfigFileBackupLocations = New CodeBase.RENVEVIAListBox()
     Me.LBL_Spacer1 = New System.Windows.Forms.Label()
     Me.LBL_Spacer2 = New System.Windows.Forms.Label()
     Me.LBL_Spacer3 = New System.Windows.Forms.Label()
@@ -305,12 +305,12 @@ Partial Class OptionsFileLocations_UC
 
   Friend WithEvents FRM_DefaultModelLoc As GroupBox
   Friend WithEvents FRM_DatabaseSearch As GroupBox
-  Public WithEvents LST_DatabaseLocations As AFTListBox
+  Public WithEvents LST_DatabaseLocations As RENVEVIAListBox
   Public WithEvents BTN_BrowseDatabase As Button
   Public WithEvents BTN_DeleteDatabase As Button
-  Public WithEvents LST_DefaultFileLocations As AFTListBox
+  Public WithEvents LST_DefaultFileLocations As RENVEVIAListBox
   Friend WithEvents FRM_ConfigFileBackup As GroupBox
-  Public WithEvents LST_ConfigFileBackupLocations As AFTListBox
+  Public WithEvents LST_ConfigFileBackupLocations As RENVEVIAListBox
   Public WithEvents BTN_DeleteConfigFileLocations As Button
   Public WithEvents BTN_BrowseConfigFileLocations As Button
   Friend WithEvents LBL_SelectOne As Label

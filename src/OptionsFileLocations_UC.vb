@@ -26,7 +26,7 @@ Friend Class OptionsFileLocations_UC
       '-- Load the default file locations
       LST_DefaultFileLocations.BindStart()
       For i = 1 To .NumDefaultFolders
-        LST_DefaultFileLocations.AFTListAdd(.DefaultFolders(i), -1)
+        LST_DefaultFileLocations.RENVEVIAListAdd(.DefaultFolders(i), -1)
       Next
       LST_DefaultFileLocations.BindEnd()
 
@@ -35,20 +35,20 @@ Friend Class OptionsFileLocations_UC
       If .NumDefaultFolders > 0 Then
         LST_DefaultFileLocations.SelectedIndex = Find_ListBox_ListIndex(LST_DefaultFileLocations, .DefaultFolder, False, False)
       ElseIf Not EmptyString(.DefaultFolder) Then
-        LST_DefaultFileLocations.AFTListAdd(.DefaultFolder, -1)
+        LST_DefaultFileLocations.RENVEVIAListAdd(.DefaultFolder, -1)
       End If
 
       '-- Load the database search locations and additional database locations for this session
       LST_DatabaseLocations.BindStart()
       For i = 1 To .NumDatabaseLocations
-        LST_DatabaseLocations.AFTListAdd(.DatabaseLocations(i), -1)
+        LST_DatabaseLocations.RENVEVIAListAdd(.DatabaseLocations(i), -1)
       Next
       LST_DatabaseLocations.BindEnd()
 
       '-- Load the backup folder locations
       LST_ConfigFileBackupLocations.BindStart()
       For i = 1 To .NumConfigFileLocations
-        LST_ConfigFileBackupLocations.AFTListAdd(.ConfigFileLocations(i), -1)
+        LST_ConfigFileBackupLocations.RENVEVIAListAdd(.ConfigFileLocations(i), -1)
       Next
       LST_ConfigFileBackupLocations.BindEnd()
 
@@ -82,7 +82,7 @@ Friend Class OptionsFileLocations_UC
       FolderSelection = FileBrowser.SelectedPath
       ' The same path is never added twice.
       If Not ItemIsInList(LST_DefaultFileLocations, FolderSelection) Then
-        LST_DefaultFileLocations.AFTListAdd(FolderSelection.Trim, -1)
+        LST_DefaultFileLocations.RENVEVIAListAdd(FolderSelection.Trim, -1)
         LST_DefaultFileLocations.BindEnd()
         If CurIndex >= 0 Then
           LST_DefaultFileLocations.SelectedIndex = CurIndex
@@ -105,7 +105,7 @@ Friend Class OptionsFileLocations_UC
       ' With no selection SelectedIndex is -1, so nothing is removed.
       If .SelectedIndex >= 0 Then
         '-- Remove the selected file location
-        .AFTList.RemoveAt(.SelectedIndex)
+        .RENVEVIAList.RemoveAt(.SelectedIndex)
       End If
     End With
   End Sub
@@ -139,7 +139,7 @@ Friend Class OptionsFileLocations_UC
       FolderSelection = FileBrowser.SelectedPath
       ' Every library folder is searched, so no entry needs reselecting after an add.
       If Not ItemIsInList(LST_DatabaseLocations, FolderSelection) Then
-        LST_DatabaseLocations.AFTListAdd(FolderSelection.Trim, -1)
+        LST_DatabaseLocations.RENVEVIAListAdd(FolderSelection.Trim, -1)
       End If
     End If
 
@@ -153,7 +153,7 @@ Friend Class OptionsFileLocations_UC
     With LST_DatabaseLocations
       If .SelectedIndex >= 0 Then
         '-- Remove the selected file location
-        .AFTList.RemoveAt(.SelectedIndex)
+        .RENVEVIAList.RemoveAt(.SelectedIndex)
       End If
     End With
   End Sub
@@ -184,7 +184,7 @@ Friend Class OptionsFileLocations_UC
       FolderSelection = FileBrowser.SelectedPath
       ' Every backup folder is used, so no active entry is chosen here.
       If Not ItemIsInList(LST_ConfigFileBackupLocations, FolderSelection) Then
-        LST_ConfigFileBackupLocations.AFTListAdd(FolderSelection.Trim, -1)
+        LST_ConfigFileBackupLocations.RENVEVIAListAdd(FolderSelection.Trim, -1)
       End If
     End If
 
@@ -198,7 +198,7 @@ Friend Class OptionsFileLocations_UC
     With LST_ConfigFileBackupLocations
       If .SelectedIndex >= 0 Then
         '-- Remove the selected file location
-        .AFTList.RemoveAt(.SelectedIndex)
+        .RENVEVIAList.RemoveAt(.SelectedIndex)
       End If
     End With
   End Sub

@@ -28,7 +28,7 @@ Partial Class OptionsGenOther_UC
         Me.TXT_MaxTablePoints = New System.Windows.Forms.TextBox()
         Me.LBL_MaxTablePoints = New System.Windows.Forms.Label()
         Me.CHK_EnterToCloseForm = New System.Windows.Forms.CheckBox()
-        Me.FRM_Flash = New CodeBase.RENVEVIACheckedGroupBox()
+        Me.FRM_Flash = New CodeBase.AFTCheckedGroupBox()
         Me.TXT_Flash = New System.Windows.Forms.TextBox()
         Me.LBL_Flash = New System.Windows.Forms.Label()
         Me.FRM_MaxNumPoints.SuspendLayout()
@@ -117,8 +117,8 @@ Partial Class OptionsGenOther_UC
         '
         'FRM_Flash
         '
-        Me.FRM_Flash.RENVEVIALineColor = System.Drawing.Color.LightGray
-        Me.FRM_Flash.RENVEVIAText = "Flash Curve Fit"
+        Me.FRM_Flash.AFTLineColor = System.Drawing.Color.LightGray
+        Me.FRM_Flash.AFTText = "Flash Curve Fit"
         Me.FRM_Flash.Controls.Add(Me.TXT_Flash)
         Me.FRM_Flash.Controls.Add(Me.LBL_Flash)
         Me.FRM_Flash.Location = New System.Drawing.Point(20, 109)
@@ -175,6 +175,6 @@ Partial Class OptionsGenOther_UC
     Public WithEvents LBL_MaxTablePoints As Label
     Public WithEvents TXT_MaxGraphPoints As TextBox
     Public WithEvents LBL_MaxGraphPoints As Label
-    Friend WithEvents FRM_Flash As RENVEVIACheckedGroupBox
+    Friend WithEvents FRM_Flash As AFTCheckedGroupBox
     Public WithEvents CHK_EnterToCloseForm As CheckBox
 End Class

@@ -27,9 +27,9 @@ Friend Class OptionsGenOther_UC
 
          ' Zero flashes means curve fitting is off, and the flash box stays empty.
          If .NumFlashes = 0 Then
-            Me.FRM_Flash.RENVEVIAChecked = False
+            Me.FRM_Flash.AFTChecked = False
          Else
-            Me.FRM_Flash.RENVEVIAChecked = True
+            Me.FRM_Flash.AFTChecked = True
             TXT_Flash.Text = .NumFlashes.ToString
          End If
 
@@ -48,7 +48,7 @@ Friend Class OptionsGenOther_UC
    End Sub
 
    Private Sub FRM_Flash_CheckedChanged() Handles FRM_Flash.CheckedChanged
-      If Me.FRM_Flash.RENVEVIAChecked Then
+      If Me.FRM_Flash.AFTChecked Then
          EnableControlsInContainer(UserOptions_Form, FRM_Flash, True, True, True)
          With TXT_Flash
             If String.IsNullOrEmpty(.Text) Then .Text = "20"

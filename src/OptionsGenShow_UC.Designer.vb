@@ -179,7 +179,7 @@ Partial Class OptionsGenShow_UC
         '
         'BTN_SetHighlightColor
         '
-        Me.BTN_SetHighlightColor.Image = My.Resources.Resources.renvevia16_Color_Mode_Spot_Color
+        Me.BTN_SetHighlightColor.Image = My.Resources.Resources.aft16_Color_Mode_Spot_Color
         Me.BTN_SetHighlightColor.Location = New System.Drawing.Point(158, 44)
         Me.BTN_SetHighlightColor.Name = "BTN_SetHighlightColor"
         Me.BTN_SetHighlightColor.Size = New System.Drawing.Size(21, 21)

@@ -24,7 +24,7 @@ Partial Class OptionsSizingPrefs_UC
     Private Sub InitializeComponent()
         Me.GRD_SizingColors = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.FRM_SNPPrefs = New System.Windows.Forms.GroupBox()
-        Me.CMB_SNaP_Pos = New AFTComboBox()
+        Me.CMB_SNaP_Pos = New RENVEVIAComboBox()
         Me.LBL_SNaP_Pos = New System.Windows.Forms.Label()
         Me.CHK_CandSetContinuityCol = New System.Windows.Forms.CheckBox()
         Me.BTN_SetColors = New System.Windows.Forms.Button()
@@ -151,7 +151,7 @@ Partial Class OptionsSizingPrefs_UC
     Public WithEvents GRD_SizingColors As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Friend WithEvents FRM_SNPPrefs As Windows.Forms.GroupBox
     Friend WithEvents CHK_CandSetContinuityCol As Windows.Forms.CheckBox
-    Friend WithEvents CMB_SNaP_Pos As AFTComboBox
+    Friend WithEvents CMB_SNaP_Pos As RENVEVIAComboBox
     Friend WithEvents LBL_SNaP_Pos As Windows.Forms.Label
     Public WithEvents BTN_SetColors As Windows.Forms.Button
     Friend WithEvents FRM_PanelPrefs As Windows.Forms.GroupBox

@@ -6,9 +6,9 @@ Friend Class OptionsSizingPrefs_UC
     Private Sub OptionsSizingPrefs_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         With CMB_SNaP_Pos
             .BindStart()
-            .AFTList.Clear()
-            .AFTList.Add(New AFTListItem("Bottom", 0))
-            .AFTList.Add(New AFTListItem("Top", 1))
+            .RENVEVIAList.Clear()
+            .RENVEVIAList.Add(New AFTListItem("Bottom", 0))
+            .RENVEVIAList.Add(New AFTListItem("Top", 1))
             .BindEnd()
         End With
 
@@ -30,7 +30,7 @@ Friend Class OptionsSizingPrefs_UC
         LoadColorsFromPrefs()
 
         ' Values 0 and 1 from the list items are matched against SNPOrientation.
-        CMB_SNaP_Pos.AFTListSetSelectedItem(ComponentData.SizingPrefs.SNPOrientation, True)
+        CMB_SNaP_Pos.RENVEVIAListSetSelectedItem(ComponentData.SizingPrefs.SNPOrientation, True)
         CHK_CandSetContinuityCol.Checked = ComponentData.SizingPrefs.ShowCandSetContDiscCol
 
     End Sub

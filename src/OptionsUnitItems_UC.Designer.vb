@@ -30,8 +30,8 @@ Partial Class OptionsUnitItems_UC
         Me.LBL_UnitFamily = New System.Windows.Forms.Label()
         Me.FRM_UnitDescription = New System.Windows.Forms.GroupBox()
         Me.LBL_UnitDescription = New System.Windows.Forms.Label()
-        Me.LST_UnitsUsed = New CodeBase.AFTCheckedListBox()
-        Me.LST_UnitFamily = New CodeBase.AFTListBox()
+        Me.LST_UnitsUsed = New CodeBase.RENVEVIACheckedListBox()
+        Me.LST_UnitFamily = New CodeBase.RENVEVIAListBox()
         Me.LBL_PreferStar = New System.Windows.Forms.Label()
         Me.mCustomUnit = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mCustomUnitEdit = New System.Windows.Forms.ToolStripMenuItem()
@@ -231,8 +231,8 @@ Partial Class OptionsUnitItems_UC
         Me.ResumeLayout(False)
 
     End Sub
-    Public WithEvents LST_UnitsUsed As CodeBase.AFTCheckedListBox
-    Public WithEvents LST_UnitFamily As CodeBase.AFTListBox
+    Public WithEvents LST_UnitsUsed As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_UnitFamily As CodeBase.RENVEVIAListBox
     Public WithEvents BTN_ClearAll As System.Windows.Forms.Button
     Public WithEvents BTN_AddAllMetric As System.Windows.Forms.Button
     Public WithEvents BTN_AddAllUS As System.Windows.Forms.Button

@@ -29,7 +29,7 @@ Friend Class OptionsUnitItems_UC
             Exit Sub
         End If
 
-        iFamilyType = LST_UnitFamily.AFTListSelectedValue
+        iFamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
 
 
         ' The list is hidden while it is refilled so that LST_UnitsUsed_SelectedIndexChanged,
@@ -67,9 +67,9 @@ Friend Class OptionsUnitItems_UC
         If String.IsNullOrEmpty(sUnitName) Then Exit Sub
 
         With Me.LST_UnitsUsed
-            For i = 0 To .AFTList.Count - 1
-                If Me.LST_UnitsUsed.AFTList.Item(i).Name = sUnitName Then
-                    Me.LST_UnitsUsed.AFTList.Item(i).Name = Me.LST_UnitsUsed.AFTList.Item(i).Name & " (*)"
+            For i = 0 To .RENVEVIAList.Count - 1
+                If Me.LST_UnitsUsed.RENVEVIAList.Item(i).Name = sUnitName Then
+                    Me.LST_UnitsUsed.RENVEVIAList.Item(i).Name = Me.LST_UnitsUsed.RENVEVIAList.Item(i).Name & " (*)"
                     ' Clears the selection after starring, so UpdateUnitDescription finds no unit
                     ' and blanks the description.
                     .SelectedIndex = -1
@@ -92,7 +92,7 @@ Friend Class OptionsUnitItems_UC
             Bad = True
         Else
             If LST_UnitFamily.SelectedIndex >= 0 Then
-                iFamilyType = LST_UnitFamily.AFTListSelectedValue
+                iFamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
             Else
                 iFamilyType = -1
                 Bad = True
@@ -101,7 +101,7 @@ Friend Class OptionsUnitItems_UC
             ' A unit index is read only when a family is selected.
             If iFamilyType >= 0 Then
                 If LST_UnitsUsed.SelectedIndex >= 0 Then
-                    iUnitIndex = LST_UnitsUsed.AFTListSelectedValue
+                    iUnitIndex = LST_UnitsUsed.RENVEVIAListSelectedValue
                 Else
                     iUnitIndex = -1
                     Bad = True
@@ -125,13 +125,13 @@ Friend Class OptionsUnitItems_UC
         If LoadFlag = True Then Exit Sub
         If LST_UnitFamily.SelectedIndex = -1 Then Exit Sub
 
-        iFamilyType = LST_UnitFamily.AFTListSelectedValue
+        iFamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
 
         With Me.LST_UnitsUsed
             ' Selection changes raised while the list is hidden for a refill are ignored, so only
             ' user clicks change which units are enabled.
             If .SelectedIndex >= 0 And .Visible Then
-                iUnitIndex = LST_UnitsUsed.AFTListSelectedValue
+                iUnitIndex = LST_UnitsUsed.RENVEVIAListSelectedValue
 
                 'enable the unit index
                 If .GetItemChecked(.SelectedIndex) Then
@@ -151,7 +151,7 @@ Friend Class OptionsUnitItems_UC
         If EXE_Mode Then On Error Resume Next
         If LST_UnitFamily.SelectedIndex < 0 Then Exit Sub
 
-        iFamilyType = LST_UnitFamily.AFTListSelectedValue
+        iFamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
         ' LoadFlag suppresses the description update and the unit enable/disable handler while the
         ' selection is reset and the list refilled.
         LoadFlag = True
@@ -166,7 +166,7 @@ Friend Class OptionsUnitItems_UC
         If EXE_Mode Then On Error Resume Next
         If LST_UnitFamily.SelectedIndex < 0 Then Exit Sub
 
-        iFamilyType = LST_UnitFamily.AFTListSelectedValue
+        iFamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
         LoadFlag = True
         Call SelectSIUnits(iFamilyType)
         Call FillAndSelectUnits(LST_UnitsUsed, iFamilyType)
@@ -179,7 +179,7 @@ Friend Class OptionsUnitItems_UC
         If EXE_Mode Then On Error Resume Next
         If LST_UnitFamily.SelectedIndex < 0 Then Exit Sub
 
-        iFamilyType = LST_UnitFamily.AFTListSelectedValue
+        iFamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
         LoadFlag = True
         Call DeselectAllUnits(iFamilyType)
         Call FillAndSelectUnits(LST_UnitsUsed, iFamilyType)
@@ -219,7 +219,7 @@ Friend Class OptionsUnitItems_UC
             Exit Sub
         End If
 
-        FamilyType = Me.LST_UnitFamily.AFTListSelectedValue
+        FamilyType = Me.LST_UnitFamily.RENVEVIAListSelectedValue
 
         If Not CreateNewCustom Then
             With Me.LST_UnitsUsed
@@ -228,7 +228,7 @@ Friend Class OptionsUnitItems_UC
                     Call ShowMessage("No unit selected.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                     Exit Sub
                 End If
-                UnitIndex = .AFTListSelectedValue
+                UnitIndex = .RENVEVIAListSelectedValue
 
                 ' Only units whose Source is compiledUnit may be edited; every other unit is
                 ' refused.
@@ -270,14 +270,14 @@ Friend Class OptionsUnitItems_UC
             Exit Sub
         End If
 
-        FamilyType = Me.LST_UnitFamily.AFTListSelectedValue
+        FamilyType = Me.LST_UnitFamily.RENVEVIAListSelectedValue
 
         With Me.LST_UnitsUsed
             If .SelectedIndex = -1 Then
                 Call ShowMessage("No unit selected.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                 Exit Sub
             End If
-            UnitIndex = .AFTListSelectedValue
+            UnitIndex = .RENVEVIAListSelectedValue
 
             If UnitFamily(FamilyType).UnitType(UnitIndex).Source <> eUnitSource.compiledUnit Then
                 Call ShowMessage("Cannot delete an internal, read-only unit.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)

@@ -38,7 +38,7 @@ Partial Class OptionsWkspJunctions_UC
         Me.FRM_SizeAndLabelLocation = New System.Windows.Forms.GroupBox
         Me.LBL_Location = New System.Windows.Forms.Label
         Me.LBL_Size = New System.Windows.Forms.Label
-        Me.CMB_IconSize = New CodeBase.AFTComboBox
+        Me.CMB_IconSize = New CodeBase.RENVEVIAComboBox
         Me.FRM_IconStyle = New System.Windows.Forms.GroupBox
         Me.OPT_TransparentIcons = New System.Windows.Forms.RadioButton
         Me.OPT_ClassicIcons = New System.Windows.Forms.RadioButton
@@ -363,7 +363,7 @@ Partial Class OptionsWkspJunctions_UC
         Me.ResumeLayout(False)
 
     End Sub
-    Public WithEvents CMB_IconSize As CodeBase.AFTComboBox
+    Public WithEvents CMB_IconSize As CodeBase.RENVEVIAComboBox
     Public WithEvents IMG_IconSize As System.Windows.Forms.PictureBox
     Public WithEvents OPT_JctLabLoc_Left As System.Windows.Forms.RadioButton
     Public WithEvents OPT_JctLabLoc_BottomLeft As System.Windows.Forms.RadioButton

@@ -7,12 +7,12 @@ Friend Class OptionsWkspJunctions_UC
 
         With CMB_IconSize
             .BindStart()
-            .AFTListAdd("200%", 200)
-            .AFTListAdd("150%", 150)
-            .AFTListAdd("100%", 100)
-            .AFTListAdd("75%", 75)
-            .AFTListAdd("50%", 50)
-            .AFTListAdd("25%", 25)
+            .RENVEVIAListAdd("200%", 200)
+            .RENVEVIAListAdd("150%", 150)
+            .RENVEVIAListAdd("100%", 100)
+            .RENVEVIAListAdd("75%", 75)
+            .RENVEVIAListAdd("50%", 50)
+            .RENVEVIAListAdd("25%", 25)
             .BindEnd()
         End With
 
@@ -27,7 +27,7 @@ Friend Class OptionsWkspJunctions_UC
                     OPT_ClassicIcons.Checked = True
             End Select
 
-            CMB_IconSize.AFTListSetSelectedItem(.JunctionIconSize, True)
+            CMB_IconSize.RENVEVIAListSetSelectedItem(.JunctionIconSize, True)
             ' Values 0 to 7 run clockwise from Top and match each radio button's Tag; any other
             ' value leaves the designer default, Top, checked.
             Select Case .JctLabelLoc
@@ -71,8 +71,8 @@ Friend Class OptionsWkspJunctions_UC
             With IMG_IconSize
                 ' The preview scales from a 32-pixel base by the selected percentage, e.g. 150
                 ' gives 48 x 48 and 25 gives 8 x 8.
-                .Width = CMB_IconSize.AFTListSelectedValue / 100.0 * 32.0
-                .Height = CMB_IconSize.AFTListSelectedValue / 100.0 * 32.0
+                .Width = CMB_IconSize.RENVEVIAListSelectedValue / 100.0 * 32.0
+                .Height = CMB_IconSize.RENVEVIAListSelectedValue / 100.0 * 32.0
                 ' Centres the resized preview vertically on the combo box.
                 .Top = CMB_IconSize.Top + CMB_IconSize.Height / 2 - .Height / 2
             End With

@@ -23,8 +23,8 @@ Partial Class OptionsWkspLabels_UC
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         FRA_AutoInc = New GroupBox()
-        CMB_JctAutoInc = New AFTComboBox()
-        CMB_PipeAutoInc = New AFTComboBox()
+        CMB_JctAutoInc = New RENVEVIAComboBox()
+        CMB_PipeAutoInc = New RENVEVIAComboBox()
         Label2 = New Label()
         lblPipeAutoInc = New Label()
         FRM_LabelDrag = New GroupBox()
@@ -158,8 +158,8 @@ Partial Class OptionsWkspLabels_UC
     End Sub
 
     Public WithEvents FRA_AutoInc As GroupBox
-    Public WithEvents CMB_JctAutoInc As AFTComboBox
-    Public WithEvents CMB_PipeAutoInc As AFTComboBox
+    Public WithEvents CMB_JctAutoInc As RENVEVIAComboBox
+    Public WithEvents CMB_PipeAutoInc As RENVEVIAComboBox
     Public WithEvents Label2 As Label
     Public WithEvents lblPipeAutoInc As Label
     Public WithEvents FRM_LabelDrag As GroupBox

@@ -11,14 +11,14 @@ Friend Class OptionsWkspLabels_UC
 
         Dim j As Integer
         For j = 1 To 10
-            CMB_PipeAutoInc.AFTListAdd(ToSTR(j), j)
-            CMB_JctAutoInc.AFTListAdd(ToSTR(j), j)
+            CMB_PipeAutoInc.RENVEVIAListAdd(ToSTR(j), j)
+            CMB_JctAutoInc.RENVEVIAListAdd(ToSTR(j), j)
         Next
         ' After 1 to 10 the lists continue in tens, so each holds 19 entries: 1 through 10, then
         ' 20 through 100.
         For j = 20 To 100 Step 10
-            CMB_PipeAutoInc.AFTListAdd(ToSTR(j), j)
-            CMB_JctAutoInc.AFTListAdd(ToSTR(j), j)
+            CMB_PipeAutoInc.RENVEVIAListAdd(ToSTR(j), j)
+            CMB_JctAutoInc.RENVEVIAListAdd(ToSTR(j), j)
         Next
         CMB_PipeAutoInc.BindEnd()
         CMB_JctAutoInc.BindEnd()

@@ -11,21 +11,21 @@ Partial Class Orifice_Form
     Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents CMB_IconSize As RENVEVIAComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As AFTTabPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents BTN_Constraints As System.Windows.Forms.Button
     Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
-    Public WithEvents LST_Constraints As AFTCheckedListBox
+    Public WithEvents LST_Constraints As RENVEVIACheckedListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As AFTListBox
+    Public WithEvents LST_CostsInfo As RENVEVIAListBox
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
@@ -33,16 +33,16 @@ Partial Class Orifice_Form
     Public WithEvents LBL_Constraints As System.Windows.Forms.Label
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As AFTTabPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As AFTTabPage
-    Public WithEvents LST_Undefined As AFTListBox
+    Public WithEvents TAB_Notes As RENVEVIATabPage
+    Public WithEvents LST_Undefined As RENVEVIAListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As AFTTabPage
-    Public WithEvents TAB_Specs As AFTTab
+    Public WithEvents TAB_Status As RENVEVIATabPage
+    Public WithEvents TAB_Specs As RENVEVIATab
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label

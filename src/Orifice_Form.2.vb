@@ -7,12 +7,6 @@ Partial Friend Class Orifice_Form
 #Region " Variables "
     Protected IsLoadingUnits As Boolean = False
     ''' <summary>
-    ''' The initializer runs once, when the form is constructed, so this holds the global flag's
-    ''' value from that moment. Later changes to ModelSavedFlag are not seen unless the property is
-    ''' assigned again.
-    ''' </summary>
-    Public Property ModelSavedStateAfterClose As Boolean = GlobalDeclarations.ModelSavedFlag
-    ''' <summary>
     ''' Each form instance gets its own controller. It is not added to components, so the Dispose
     ''' override here does not dispose it.
     ''' </summary>
@@ -47,7 +41,7 @@ Partial Friend Class Orifice_Form
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As AFT.SelteVel
+    Public WithEvents CMB_ElevationUnits As SelteVel
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -58,26 +52,26 @@ Partial Friend Class Orifice_Form
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As AFT.AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFT.AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As AFT.AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As AFT.SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents CHK_ExitOrifice As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_UserBaseAreaUnits As AFT.SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As SelteVel
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BaseAreaType As AFT.AFTComboBox
+    Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents OPT_FlowAreaType_Diameter As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowAreaType_Area As System.Windows.Forms.RadioButton
     Public WithEvents TXT_FlowArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowAreaUnits As AFT.SelteVel
+    Public WithEvents CMB_FlowAreaUnits As SelteVel
     Public WithEvents TXT_R_D As System.Windows.Forms.TextBox
     Public WithEvents LBL_AreaRatioDownstream As System.Windows.Forms.Label
     Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label

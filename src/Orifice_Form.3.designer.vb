@@ -71,7 +71,7 @@ Partial Class Orifice_Form
         Me.TAB_Curve_LossMultipliers = New CodeBase.RENVEVIATabPage
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.BTN_EditLossGrid = New CodeBase.RENVEVIAButtonSplit
+        Me.BTN_EditLossGrid = New CodeBase.AFTButtonSplit
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem
@@ -394,7 +394,7 @@ Partial Class Orifice_Form
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(698, 63)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -409,7 +409,7 @@ Partial Class Orifice_Form
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(698, 7)
         Me.BTN_OK.Name = "BTN_OK"
@@ -425,7 +425,7 @@ Partial Class Orifice_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(698, 35)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -440,7 +440,7 @@ Partial Class Orifice_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(698, 91)
         Me.BTN_Help.Name = "BTN_Help"
@@ -1049,7 +1049,7 @@ Partial Class Orifice_Form
         'BTN_EditLossGrid
         '
         Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditLossGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditLossGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditLossGrid.Location = New System.Drawing.Point(254, 180)
         Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"
@@ -1069,14 +1069,14 @@ Partial Class Orifice_Form
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(349, 26)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(349, 26)
         Me.mClear.Text = "Clear All Data"
@@ -1089,7 +1089,7 @@ Partial Class Orifice_Form
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(349, 26)
         Me.mCopy.Text = "C&opy to Clipboard"

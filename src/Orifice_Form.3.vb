@@ -12,7 +12,7 @@ Partial Class Orifice_Form
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As CodeBase.AFTCheckedListBox
+    Public WithEvents LST_DesignAlerts As CodeBase.RENVEVIACheckedListBox
     Public WithEvents OPT_Loss_Cd_Inline As System.Windows.Forms.RadioButton
     Public WithEvents FRM_FillingDrainingVentProperties As System.Windows.Forms.GroupBox
     Public WithEvents TXT_FillingDrainingGasTemperature As System.Windows.Forms.TextBox
@@ -44,12 +44,12 @@ Partial Class Orifice_Form
             JumpToJctIndex = value
         End Set
     End Property
-    Public ReadOnly Property cCMB_CustomList As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
-    Public ReadOnly Property cCMB_Name As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -108,7 +108,7 @@ Partial Class Orifice_Form
             Return CMB_ElevationUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_IconSize As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -143,7 +143,7 @@ Partial Class Orifice_Form
             Return LBL_InitialTemperature
         End Get
     End Property
-    Public ReadOnly Property cTab_Specs As AFTTabPage Implements iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -232,7 +232,7 @@ Partial Class Orifice_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return CMB_BaseAreaType
         End Get
@@ -287,7 +287,7 @@ Partial Class Orifice_Form
         End Get
     End Property
 
-    Public ReadOnly Property cGRA_Curve As AFTGraph Implements iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve As RENVEVIAGraph Implements iSpecWinCurveData.cGRA_Curve
         Get
             Return GRA_Curve
         End Get
@@ -396,8 +396,6 @@ Partial Class Orifice_Form
         End Get
     End Property
 
-    Private Property IsLoadingUnits As Boolean
-
     ''' <summary>
     ''' Controls are released as soon as closing starts. Any error raised while disposing them is
     ''' dropped here, so it does not escape the closing event.
@@ -493,7 +491,7 @@ Partial Class Orifice_Form
             ' When automated sizing is used anywhere, this tab is hidden on this form.
             TAB_Sizing.TabVisible = False
         End If
-        TbStopRet = CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
+        TbStopRet = CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
 
 
         ' A complexity level of 100 or more gives the simplified view. Design alerts, sizing,

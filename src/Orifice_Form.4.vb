@@ -228,7 +228,7 @@ Partial Friend Class Orifice_Form
                 CMB_UserBaseAreaUnits.BindStart()
                 TXT_UserBaseArea.Text = ""
             Else
-                Select Case CMB_BaseAreaType.AFTListSelectedValue
+                Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
                     ' These base area types take no user value, so the value and units are cleared
                     ' and disabled.
                     Case 0, 1, 4, 5

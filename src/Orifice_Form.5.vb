@@ -76,7 +76,7 @@ Partial Friend Class Orifice_Form
 
         With LST_Undefined
             ' The selection is cleared at once, so the list only displays items.
-            If .AFTList.Count > 0 Then .SelectedIndex = -1
+            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
         End With
 
 
@@ -537,12 +537,12 @@ Partial Friend Class Orifice_Form
         ' the junction's Number is the tag.
         If CBO_Value = "Parent Junction Data" And CType(CMB_SameAs, ComboBox).SelectedIndex = 0 Then
             'case of parent junction data
-            Otherindex = CMB_SameAs.AFTListSelectedValue()
+            Otherindex = CMB_SameAs.RENVEVIAListSelectedValue()
             CopyOtherJct(Otherindex, 0, True)
 
         Else
             'case of previously defined component
-            Otherindex = CMB_SameAs.AFTListSelectedValue()
+            Otherindex = CMB_SameAs.RENVEVIAListSelectedValue()
             OtherTag = JctObj(Otherindex).Number
             ' Choosing this same junction copies nothing.
             If Otherindex = CurrentJctIndex Then Exit Sub

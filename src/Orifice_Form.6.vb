@@ -465,7 +465,7 @@ Partial Friend Class Orifice_Form
 
             End With
 
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
             ' Types 2 and up take a user base area, which needs units before the loss value can be
             ' updated.
             If .BaseAreaType >= 2 Then
@@ -506,9 +506,9 @@ Partial Friend Class Orifice_Form
                         LST_Constraints.SetItemChecked(ListIndex, True)
                     End If
                 Next iCounter
-                BTN_SelectConstraint_All.Enabled = (LST_Constraints.AFTList.Count > 0)
-                BTN_SelectConstraint_None.Enabled = (LST_Constraints.AFTList.Count > 0)
-                BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.AFTList.Count > 0)
+                BTN_SelectConstraint_All.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+                BTN_SelectConstraint_None.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+                BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
             End If
 
             ClearOptions(FRM_Sizing)
@@ -683,7 +683,7 @@ Partial Friend Class Orifice_Form
         Dim JctIndex As Integer
         JctIndex = ComponentData.ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If JctIndex > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", JctIndex)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", JctIndex)
             ' "Parent Junction Data" is added at the top, but nothing is preselected.
             CMB_SameAs.SelectedIndex = -1
 

@@ -188,7 +188,7 @@ Partial Friend Class Orifice_Form
 
             'Base Area
             .BaseAreaUnits = "None"
-            .BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
+            .BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue
             ' A negative selection (nothing chosen) falls back to type 0. Types 2 and above read a
             ' user base area, and CSingle raises on empty text.
             If .BaseAreaType < 0 Then .BaseAreaType = 0

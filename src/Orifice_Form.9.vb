@@ -105,7 +105,7 @@ ErrHandler:
         ' A negative index means no item is involved.
         If e.Index < 0 Then Exit Sub
 
-        lstData = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        lstData = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         ' ItemCheck fires before the box changes state, so the new state comes from e.NewValue,
         ' not from the list. An indeterminate check counts as in use.
         Flag = (e.NewValue <> CheckState.Unchecked)
@@ -422,7 +422,7 @@ ErrHandler:
                 ' The cell is drawn first so the icon paints over its content rather than being
                 ' covered by it.
                 E.DrawCell()
-                E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, iconRect)
+                E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconRect)
             End If
         End If
     End Sub

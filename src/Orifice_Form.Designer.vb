@@ -16,15 +16,15 @@ Partial Class Orifice_Form
     Public WithEvents TXT_Check As TextBox
     Public WithEvents BTN_ScaleMultiplier As Button
     Public WithEvents BTN_GetNominalID As Button
-    Public WithEvents TAB_Curve_LossMultipliers As AFTTabPage
+    Public WithEvents TAB_Curve_LossMultipliers As RENVEVIATabPage
     Public WithEvents LBL_MaxAxis As Label
     Public WithEvents BTN_UpdateGraph As Button
     Public WithEvents TXT_MaxAxisValue As TextBox
-    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
     Public WithEvents IMG_Equation As PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
-    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
+    Public WithEvents TAB_Curve As RENVEVIATab
     Public WithEvents TXT_BackPressure As TextBox
     Public WithEvents CMB_BackPressureUnits As SelteVel
     Public WithEvents OPT_BackPressureType_Head As RadioButton
@@ -36,7 +36,7 @@ Partial Class Orifice_Form
     Public WithEvents FRM_ExitOrifice As GroupBox
     Public WithEvents LBL_Loss As Label
     Public WithEvents _FRM_TabFolder_0 As Panel
-    Public WithEvents TAB_LossModel As AFTTabPage
+    Public WithEvents TAB_LossModel As RENVEVIATabPage
     Public WithEvents CHK_DisplayName As CheckBox
     Public WithEvents CHK_DisplayNumber As CheckBox
     Public WithEvents FRM_Display As GroupBox

@@ -28,7 +28,7 @@ Partial Friend Class Orifice_Form
 	Friend WithEvents Panel1 As System.Windows.Forms.Panel
 	Friend WithEvents Panel2 As System.Windows.Forms.Panel
 	Friend WithEvents Panel3 As System.Windows.Forms.Panel
-	Friend WithEvents BTN_EditLossGrid As RENVEVIAButtonSplit
+	Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
 	Friend WithEvents LBL_LayersInfoHelp As System.Windows.Forms.LinkLabel
 	''' <summary>
 	''' A second ToolTip instance, so its text and timing are set apart from ToolTip1.
@@ -78,7 +78,7 @@ Partial Friend Class Orifice_Form
 	''' Fields keep their values after Close, so the caller can read this as long as it holds a
 	''' reference to the form.
 	''' </summary>
-	Public ModelSavedStateAfterClose As GlobalDeclarations.ModelSaveFlagEnum
+	Public ModelSavedStateAfterClose As GlobalDeclarations.ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
 
 	Friend TempRawDataObj As RawDataSet
 	Friend TempRawDataOverwrite As Integer
@@ -99,10 +99,5 @@ Partial Friend Class Orifice_Form
 	''' before it is allocated throws a NullReferenceException.
 	''' </summary>
 	Private SaveDAIDs() As Integer
-
-	''' <summary>
-	''' Not a Windows Forms control and not declared WithEvents. It is Nothing until it is created.
-	''' </summary>
-	Private TTController As DevExpress.Utils.ToolTipController
 
 End Class

@@ -49,10 +49,10 @@ Partial Friend Class OutputControl_Form
 			End If
 
             'display the report units in the combo box
-            i = CMB_UnitStyle.AFTListGetIndex(.UnitStyle)
+            i = CMB_UnitStyle.RENVEVIAListGetIndex(.UnitStyle)
             ' An unknown UnitStyle falls back to the first entry. When the list is empty, i stays
             ' negative and nothing is selected.
-            If i < 0 And CMB_UnitStyle.AFTList.Count > 0 Then i = 0
+            If i < 0 And CMB_UnitStyle.RENVEVIAList.Count > 0 Then i = 0
             CMB_UnitStyle.SelectedIndex = i
 
             'the number of decimal places for report numbers
@@ -119,9 +119,9 @@ Partial Friend Class OutputControl_Form
             If XTSEnabled = True Then ' Time-dependent outputs are enabled
                 If EmptyString(OutputData.TimeFormat) Then
                     If UnitsExist(ComponentData.TransientControl.TimeStepUnits) Then
-                        CMB_TimeFormat.AFTListSetSelectedItem(ComponentData.TransientControl.TimeStepUnits, True)
+                        CMB_TimeFormat.RENVEVIAListSetSelectedItem(ComponentData.TransientControl.TimeStepUnits, True)
                     Else
-                        CMB_TimeFormat.AFTListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(24), True)
+                        CMB_TimeFormat.RENVEVIAListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(24), True)
                     End If
                 Else
                     CMB_TimeFormat.SelectedIndex = 0 'necessary to set -1 below
@@ -130,18 +130,18 @@ Partial Friend Class OutputControl_Form
                     ' texts. Any other value is the item text itself.
                     For i = 1 To 3
                         If OutputData.TimeFormat = ToSTR(i) Then
-                            CMB_TimeFormat.AFTListSetSelectedItem(GetNumberFormatTextFromIndex(i), True)
+                            CMB_TimeFormat.RENVEVIAListSetSelectedItem(GetNumberFormatTextFromIndex(i), True)
                             Exit For
                         End If
                     Next
                     ' No numeric code matched, so the stored string is taken as the item text.
                     If CMB_TimeFormat.SelectedIndex = -1 Then
-                        CMB_TimeFormat.AFTListSetSelectedItem(OutputData.TimeFormat, True)
+                        CMB_TimeFormat.RENVEVIAListSetSelectedItem(OutputData.TimeFormat, True)
                     End If
                 End If
                 ' If nothing matched, the first time format is used.
                 If CMB_TimeFormat.SelectedIndex < 0 Then
-                    CMB_TimeFormat.SelectedItem = CMB_TimeFormat.AFTList(0)
+                    CMB_TimeFormat.SelectedItem = CMB_TimeFormat.RENVEVIAList(0)
                 End If
             End If
 
@@ -156,12 +156,12 @@ Partial Friend Class OutputControl_Form
                 TempDelta(i).UpJct = JctDeltas(i).UpJct
                 TempDelta(i).DownJct = JctDeltas(i).DownJct
                 DelString = BuildDeltaString(i)
-                LST_Deltas.AFTListAdd(DelString, TempDelta(i).DeltaType)
+                LST_Deltas.RENVEVIAListAdd(DelString, TempDelta(i).DeltaType)
             Next
             ' A scroll bar's Value can only reach Maximum - LargeChange + 1, so LargeChange - 1 is
             ' added to let it reach the last list index. With 5 deltas and LargeChange 3, Maximum
             ' is 4 + 2 = 6, and the top reachable Value is 6 - 3 + 1 = 4.
-            VSC_DeltaList.Maximum = LST_Deltas.AFTList.Count - 1 + VSC_DeltaList.LargeChange - 1
+            VSC_DeltaList.Maximum = LST_Deltas.RENVEVIAList.Count - 1 + VSC_DeltaList.LargeChange - 1
 
             SetupScenarioColorGrid()
             ScenarioMgr.UpdateScenarioOutputOrder()
@@ -274,9 +274,9 @@ Partial Friend Class OutputControl_Form
         Dim i, k As Integer
 
         With LST_ShowJcts
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 ' Value is the index into JctObj, which is not the list position.
-                k = LST_ShowJcts.AFTList(i).Value
+                k = LST_ShowJcts.RENVEVIAList(i).Value
                 .SetItemChecked(i, JctObj(k).ShowInOutput)
             Next
             ' This clears the highlight, while the check marks stay.
@@ -296,9 +296,9 @@ Partial Friend Class OutputControl_Form
         Dim i, k As Integer
 
         With LST_ShowPipes
-            For i = 0 To .AFTList.Count - 1
+            For i = 0 To .RENVEVIAList.Count - 1
                 ' Value is the index into PipeObj, which is not the list position.
-                k = LST_ShowPipes.AFTList(i).Value
+                k = LST_ShowPipes.RENVEVIAList(i).Value
                 .SetItemChecked(i, PipeObj(k).ShowInOutput)
             Next
             .SelectedIndex = -1
@@ -370,7 +370,7 @@ Partial Friend Class OutputControl_Form
             If CHK_GroupPipeCosts.CheckState = System.Windows.Forms.CheckState.Checked Then .GroupPipeCosts = True
             If CHK_ShowSubtotals.CheckState = System.Windows.Forms.CheckState.Checked Then .ShowSubTotalsOnly = True
 
-            .UnitStyle = CMB_UnitStyle.AFTListSelectedValue
+            .UnitStyle = CMB_UnitStyle.RENVEVIAListSelectedValue
             .SubtotalNumDecimal = CMB_NumDecPlaces_Subtotals.SelectedIndex
             .ItemsNumDecimal = CMB_NumDecPlaces_Items.SelectedIndex
             Call SetUserCostReportUnits()
@@ -404,13 +404,13 @@ Partial Friend Class OutputControl_Form
             End If
         End With
 
-        For i = 0 To LST_ShowPipes.AFTList.Count - 1
-            j = LST_ShowPipes.AFTList(i).Value
+        For i = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
+            j = LST_ShowPipes.RENVEVIAList(i).Value
             PipeObj(j).ShowInOutput = LST_ShowPipes.GetItemChecked(i)
         Next i
 
-        For i = 0 To LST_ShowJcts.AFTList.Count - 1
-            j = LST_ShowJcts.AFTList(i).Value
+        For i = 0 To LST_ShowJcts.RENVEVIAList.Count - 1
+            j = LST_ShowJcts.RENVEVIAList(i).Value
             JctObj(j).ShowInOutput = LST_ShowJcts.GetItemChecked(i)
         Next i
 
@@ -570,11 +570,11 @@ Partial Friend Class OutputControl_Form
         With LST_OutputTypeParameters
             ' Only the matching entry stays selected, and every other entry is deselected
             ' explicitly.
-            For i = 0 To .AFTList.Count - 1
-                If .AFTList(i).Value = OutputParam Then
-                    .AFTListSetSelectedItem(LST_OutputTypeParameters.AFTList(i).Name, True)
+            For i = 0 To .RENVEVIAList.Count - 1
+                If .RENVEVIAList(i).Value = OutputParam Then
+                    .RENVEVIAListSetSelectedItem(LST_OutputTypeParameters.RENVEVIAList(i).Name, True)
                 Else
-                    .SetSelected(.AFTListGetIndex(.AFTList(i).Name), False)
+                    .SetSelected(.RENVEVIAListGetIndex(.RENVEVIAList(i).Name), False)
                 End If
             Next
         End With

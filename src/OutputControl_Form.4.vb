@@ -88,7 +88,7 @@ Partial Class OutputControl_Form
                 ' localized "<Filter>" prompt means no filter; otherwise the name must contain the
                 ' text, ignoring case.
                 If Not String.IsNullOrEmpty(txtFilter.Text) AndAlso txtFilter.Text <> "<" & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Filter") & ">" Then
-                    If ToUpperRENVEVIA(.OutputCtrlName).IndexOf(ToUpperRENVEVIA(txtFilter.Text)) = -1 Then
+                    If ToUpperAFT(.OutputCtrlName).IndexOf(ToUpperAFT(txtFilter.Text)) = -1 Then
                         addOK = False
                     End If
                 End If

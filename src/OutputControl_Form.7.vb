@@ -4,17 +4,17 @@ Option Explicit On
 Partial Friend Class OutputControl_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents LST_ShowPipes As AFTCheckedListBox
+    Public WithEvents LST_ShowPipes As RENVEVIACheckedListBox
     Public WithEvents LBL_PipeCount As System.Windows.Forms.Label
-    Public WithEvents LST_ShowJcts As AFTCheckedListBox
+    Public WithEvents LST_ShowJcts As RENVEVIACheckedListBox
     Public WithEvents LBL_JctCount As System.Windows.Forms.Label
-    Public WithEvents LST_Deltas As AFTListBox
+    Public WithEvents LST_Deltas As RENVEVIAListBox
     Public WithEvents VSC_DeltaList As System.Windows.Forms.VScrollBar
     Public WithEvents CMB_Units As SelteVel
-    Public WithEvents CMB_Parameters As AFTComboBox
+    Public WithEvents CMB_Parameters As RENVEVIAComboBox
     Public WithEvents OPT_Inlet_Upstream As System.Windows.Forms.RadioButton
-    Public WithEvents LST_JctList_Upstream As AFTListBox
-    Public WithEvents LST_JctList_Downstream As AFTListBox
+    Public WithEvents LST_JctList_Upstream As RENVEVIAListBox
+    Public WithEvents LST_JctList_Downstream As RENVEVIAListBox
     Public WithEvents OPT_Inlet_Downstream As System.Windows.Forms.RadioButton
     Public WithEvents BTN_ChangeColor As System.Windows.Forms.Button
 
@@ -45,7 +45,7 @@ Partial Friend Class OutputControl_Form
         ComboIndex = GRD_OutputTypeParamsShown.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, eventArgs.Row, 0, eventArgs.Row, 0) 'using the "patched" code 10/28/05
 
         'Get the code from the text string
-        NewCode = GetAFTInternalUnit(ComboIndex, GRD_OutputTypeParamsShown.TextMatrix(eventArgs.Row, eventArgs.Col))
+        NewCode = GetRENVEVIAInternalUnit(ComboIndex, GRD_OutputTypeParamsShown.TextMatrix(eventArgs.Row, eventArgs.Col))
 
         Select Case WorkingOutputType
             Case objtypesEnum.objtypePipe
@@ -281,7 +281,7 @@ Partial Friend Class OutputControl_Form
         End If
 
         ' Taken before the reload so the saved checks can be matched against the old list size.
-        Dim NumPipesLoaded As Integer = LST_ShowPipes.AFTList.Count
+        Dim NumPipesLoaded As Integer = LST_ShowPipes.RENVEVIAList.Count
 
         Dim TempSavedSelection(1) As Integer
 
@@ -305,10 +305,10 @@ Partial Friend Class OutputControl_Form
             For I = 0 To LST_ShowPipes.Items.Count - 1
                 ' Only connectors are touched. When the box is checked their check mark is set
                 ' again after the reload.
-                If PipeObj(LST_ShowPipes.AFTList(I).Value).isJctConnector Then 'only interested if this is a junction connector
+                If PipeObj(LST_ShowPipes.RENVEVIAList(I).Value).isJctConnector Then 'only interested if this is a junction connector
                     If CHK_ShowJctConnectors.Checked Then
                         'no change to selection status
-                        LST_ShowPipes.AFTListSetCheckedItem(LST_ShowPipes.AFTList(I).Value)
+                        LST_ShowPipes.RENVEVIAListSetCheckedItem(LST_ShowPipes.RENVEVIAList(I).Value)
                     Else
                         'deselect
                         '5/23/08 No longer deselect things, there are bugs in the coverup code in the list box and a 
@@ -349,7 +349,7 @@ Partial Friend Class OutputControl_Form
         End If
 
         ' Count taken before the reload, for matching the saved checks.
-        Dim NumJcts As Integer = LST_ShowJcts.AFTList.Count
+        Dim NumJcts As Integer = LST_ShowJcts.RENVEVIAList.Count
 
 
         Dim TempSavedSelection(1) As Integer
@@ -379,10 +379,10 @@ Partial Friend Class OutputControl_Form
         If LST_JctList_Upstream.SelectedIndex < 0 Then Exit Sub
         If LST_JctList_Downstream.SelectedIndex < 0 Then Exit Sub
 
-        TempJct = LST_JctList_Upstream.AFTListSelectedValue
+        TempJct = LST_JctList_Upstream.RENVEVIAListSelectedValue
         DeltaAUnit = JctObj(TempJct).Number
 
-        TempJct = LST_JctList_Downstream.AFTListSelectedValue
+        TempJct = LST_JctList_Downstream.RENVEVIAListSelectedValue
         DeltaBUnit = JctObj(TempJct).Number
 
         ' A delta between a junction and itself is not added.
@@ -395,13 +395,13 @@ Partial Friend Class OutputControl_Form
         ' so entries start at index 1 and slot 0 of TempDelta is never filled here.
         If UBound(TempDelta) < TempNumDeltas Then ReDim Preserve TempDelta(TempNumDeltas + 5)
 
-        TempDelta(TempNumDeltas).DeltaType = CMB_Parameters.AFTListSelectedValue
-        TempDelta(TempNumDeltas).JctDeltaUnits = CMB_Units.AFTListSelectedNameText
+        TempDelta(TempNumDeltas).DeltaType = CMB_Parameters.RENVEVIAListSelectedValue
+        TempDelta(TempNumDeltas).JctDeltaUnits = CMB_Units.RENVEVIAListSelectedNameText
         ' JctDeltas(0) gets the same type, units and junctions as the new entry, and the list text
         ' below is built from index 0, so every write to JctDeltas(0) must happen before
         ' BuildDeltaString(0).
-        JctDeltas(0).DeltaType = CMB_Parameters.AFTListSelectedValue
-        JctDeltas(0).JctDeltaUnits = CMB_Units.AFTListSelectedNameText
+        JctDeltas(0).DeltaType = CMB_Parameters.RENVEVIAListSelectedValue
+        JctDeltas(0).JctDeltaUnits = CMB_Units.RENVEVIAListSelectedNameText
 
         If OPT_Inlet_Upstream.Checked Then
             TempDelta(TempNumDeltas).UpJct = DeltaAUnit
@@ -423,12 +423,12 @@ Partial Friend Class OutputControl_Form
         End If
 
         'populate the deltalist
-        LST_Deltas.AFTListAdd(BuildDeltaString(0), TempDelta(TempNumDeltas).DeltaType)
+        LST_Deltas.RENVEVIAListAdd(BuildDeltaString(0), TempDelta(TempNumDeltas).DeltaType)
 
         ' A WinForms scrollbar only reaches Maximum - LargeChange + 1, so LargeChange - 1 is added
         ' to let the last item be reached. Example: 10 items with LargeChange 5 gives Maximum 13
         ' and a top Value of 9.
-        VSC_DeltaList.Maximum = LST_Deltas.AFTList.Count - 1 + VSC_DeltaList.LargeChange - 1
+        VSC_DeltaList.Maximum = LST_Deltas.RENVEVIAList.Count - 1 + VSC_DeltaList.LargeChange - 1
 
     End Sub
 

@@ -339,7 +339,7 @@ Partial Friend Class OutputControl_Form
         LST_Deltas.BindEnd() 'To fill the AFTList
         ' A user can scroll up to Maximum - LargeChange + 1, so this makes the last list index
         ' reachable. With Count 10 and LargeChange 5, Maximum is 13 and the top value is 9.
-        VSC_DeltaList.Maximum = LST_Deltas.AFTList.Count - 1 + VSC_DeltaList.LargeChange - 1
+        VSC_DeltaList.Maximum = LST_Deltas.RENVEVIAList.Count - 1 + VSC_DeltaList.LargeChange - 1
 
     End Sub
 

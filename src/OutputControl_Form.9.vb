@@ -163,9 +163,9 @@ Partial Friend Class OutputControl_Form
 
         ' RemoveAt takes the zero-based list position, so the 1 added above is taken back off
         ' here.
-        LST_Deltas.AFTList.RemoveAt(ListIndex - 1)
+        LST_Deltas.RENVEVIAList.RemoveAt(ListIndex - 1)
         'make sure the the min and max for the delta scroll bar are appropriate
-        VSC_DeltaList.Maximum = LST_Deltas.AFTList.Count - 1 + VSC_DeltaList.LargeChange - 1
+        VSC_DeltaList.Maximum = LST_Deltas.RENVEVIAList.Count - 1 + VSC_DeltaList.LargeChange - 1
     End Sub
     Private Sub BTN_RemoveOutputParam_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_RemoveOutputParam.Click
 
@@ -431,9 +431,9 @@ Partial Friend Class OutputControl_Form
             'transfer the showjcts value to the selectspecial form and load the form with the correct showjcts
             .AllowOnlyObjType = ComponentData.objtypesEnum.objtypeJct
             ' Fills the dialog's list from this form's checks before it is shown.
-            For i = 0 To .LST_ShowJcts.AFTList.Count - 1
-                k = .LST_ShowJcts.AFTList(i).Value
-                j = LST_ShowJcts.AFTListGetIndex(k)
+            For i = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
+                k = .LST_ShowJcts.RENVEVIAList(i).Value
+                j = LST_ShowJcts.RENVEVIAListGetIndex(k)
                 If LST_ShowJcts.GetItemChecked(i) = True Then
                     .LST_ShowJcts.SetItemChecked(j, True)
                 Else
@@ -455,9 +455,9 @@ Partial Friend Class OutputControl_Form
             LST_ShowJcts.Visible = False
             ' Items are matched through their Value and AFTListGetIndex, not by position, when
             ' copying checks back from the dialog.
-            For i = 0 To .LST_ShowJcts.AFTList.Count - 1
-                k = .LST_ShowJcts.AFTList(i).Value
-                j = LST_ShowJcts.AFTListGetIndex(k)
+            For i = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
+                k = .LST_ShowJcts.RENVEVIAList(i).Value
+                j = LST_ShowJcts.RENVEVIAListGetIndex(k)
                 If .LST_ShowJcts.GetItemChecked(i) = True Then
                     LST_ShowJcts.SetItemChecked(j, True)
                 Else

@@ -18,8 +18,8 @@ Partial Class OutputControl_Form
     Public WithEvents LBL_ScenarioColor As Label
     Public WithEvents LBL_InOutDescription As Label
     Public WithEvents _FRM_TabFolder_5 As Panel
-    Public WithEvents TAB_MultiScenario As AFTTabPage
-    Public WithEvents TAB_Output As AFTTab
+    Public WithEvents TAB_MultiScenario As RENVEVIATabPage
+    Public WithEvents TAB_Output As RENVEVIATab
     Public WithEvents CHK_DB As CheckBox
     Public WithEvents BTN_SaveControlFormat As Button
     Public WithEvents BTN_LoadControlFormat As Button

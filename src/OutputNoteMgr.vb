@@ -348,21 +348,21 @@ Friend Class OutputNoteMgr
         lstGrids.Clear()
 
         'Steady state output of general output   
-        For Each Tab As AFTTabPage In FORMOutput.TAB_GeneralOutput.TabPages
+        For Each Tab As RENVEVIATabPage In FORMOutput.TAB_GeneralOutput.TabPages
             If Not Tab.Controls.Count > 0 Then Continue For
             If TypeOf Tab.Controls.Item(0) Is DradaVan Then
                 AddGridTolistGrids(TryCast(Tab.Controls.Item(0), DradaVan))
             End If
         Next
         'Steady state output of Pipe Output
-        For Each Tab As AFTTabPage In FORMOutput.TAB_PipeOutput.TabPages
+        For Each Tab As RENVEVIATabPage In FORMOutput.TAB_PipeOutput.TabPages
             If Not Tab.Controls.Count > 0 Then Continue For
             If TypeOf Tab.Controls.Item(0) Is DradaVan Then
                 AddGridTolistGrids(TryCast(Tab.Controls.Item(0), DradaVan))
             End If
         Next
         'Steady state output of Junction Output
-        For Each Tab As AFTTabPage In FORMOutput.TAB_JunctionOutput.TabPages
+        For Each Tab As RENVEVIATabPage In FORMOutput.TAB_JunctionOutput.TabPages
             If Not Tab.Controls.Count > 0 Then Continue For
             If TypeOf Tab.Controls.Item(0) Is DradaVan Then
                 AddGridTolistGrids(TryCast(Tab.Controls.Item(0), DradaVan))
@@ -415,7 +415,7 @@ Friend Class OutputNoteMgr
                         If idx <= -1 Then Continue For
                         ' The cell data is read, given the note ID and written back, so the grid
                         ' holds the ID; changing the local copy alone does not update the cell.
-                        Dim cl = CType(q.Grid.Cell(CellPropertySettings.flexcpData, i, idx), DradaVan.AFTCellDataStruct)
+                        Dim cl = CType(q.Grid.Cell(CellPropertySettings.flexcpData, i, idx), DradaVan.RENVEVIACellDataStruct)
                         cl.NoteId = CInt(row("NoteUniqueID"))
                         q.Grid.Cell(CellPropertySettings.flexcpData, i, idx) = cl
                     End If

@@ -434,7 +434,7 @@ HandleJunction:
                 End If
             End If
             ' DirectCast throws if the grid's parent is not an AFTTabPage.
-            If DirectCast(GridWithClick.Parent, AFTTabPage).Text.Contains("Multiple Losses") Then
+            If DirectCast(GridWithClick.Parent, RENVEVIATabPage).Text.Contains("Multiple Losses") Then
                 '6.0.0 add 430 Add right-click properties to grid popup. Change formatting to 4 indentation
                 'Make multiple losses grid like summary grids
                 mQuickGraph.Visible = False

@@ -58,7 +58,7 @@ Partial Friend Class Output_Form
         Dim ClipString(GridData.Rows - 1) As String
         Dim RowDataValue(GridData.Rows - 1) As Integer
         Dim ArrayCount As Integer
-        Dim DataRow(GridData.Rows - 1, GridData.Cols - 1) As DradaVan.AFTCellDataStruct
+        Dim DataRow(GridData.Rows - 1, GridData.Cols - 1) As DradaVan.RENVEVIACellDataStruct
         Dim SortForm As Cancel_Form
         Dim StringNeeded As Boolean
 
@@ -304,7 +304,7 @@ Partial Friend Class Output_Form
             End If
 
             For j = 0 To GridData.Cols - 1
-                DataRow(i, j) = CType(GridData.Cell(CellPropertySettings.flexcpData, i, j), DradaVan.AFTCellDataStruct)
+                DataRow(i, j) = CType(GridData.Cell(CellPropertySettings.flexcpData, i, j), DradaVan.RENVEVIACellDataStruct)
             Next
         Next
 
@@ -380,7 +380,7 @@ Partial Friend Class Output_Form
 
     End Sub
 
-    Private Sub AftLabelPoweredBy1_ItemClick(sender As Object, e As ItemClickEventArgs) Handles AftLabelPoweredBy1.ItemClick
+    Private Sub AftLabelPoweredBy1_ItemClick(sender As Object, e As ItemClickEventArgs) Handles RenveviaLabelPoweredBy1.ItemClick
         ' The page opens in the default browser through the shell.
         Process.Start("https://www.vendor.example/products/fathom")
 

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports GlobalDeclarations
+Imports CodeBase.GlobalDeclarations
 Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
 Imports DevExpress.XtraTreeList.Columns

@@ -98,20 +98,20 @@ Partial Class Output_Form
         Me.SLD_TransientGrid = New System.Windows.Forms.TrackBar()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.LBL_Directions = New System.Windows.Forms.Label()
-        Me.pnlTabs = New RENVEVIAPanel()
-        Me.P3 = New RENVEVIAPanelXpand()
+        Me.pnlTabs = New AFTPanel()
+        Me.P3 = New AFTPanelXpand()
         Me.TAB_JunctionOutput = New RENVEVIATab()
         Me.TAB_All_Junctions = New RENVEVIATabPage()
         Me.s2 = New System.Windows.Forms.Splitter()
-        Me.P2 = New RENVEVIAPanelXpand()
+        Me.P2 = New AFTPanelXpand()
         Me.TAB_PipeOutput = New RENVEVIATab()
         Me.TAB_Pipes = New RENVEVIATabPage()
         Me.s1 = New System.Windows.Forms.Splitter()
-        Me.P1 = New RENVEVIAPanelXpand()
+        Me.P1 = New AFTPanelXpand()
         Me.TAB_GeneralOutput = New RENVEVIATab()
         Me.TAB_Warnings = New RENVEVIATabPage()
         Me.TAB_General = New RENVEVIATabPage()
-        Me.RenveviaListCopy1 = New RENVEVIAListCopy()
+        Me.RenveviaListCopy1 = New AFTListCopy()
         Me.TREE_DesignAlerts = New DevExpress.XtraTreeList.TreeList()
         Me.TREE_EventsByJunction = New DevExpress.XtraTreeList.TreeList()
         Me.TREE_EventsByTime = New DevExpress.XtraTreeList.TreeList()
@@ -166,7 +166,7 @@ Partial Class Output_Form
         Me.BTN_TimeStep_ToEnd.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_TimeStep_ToEnd.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_TimeStep_ToEnd.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_TimeStep_ToEnd.Image = My.Resources.Resources.RENVEVIA16_Control_End_Blue
+        Me.BTN_TimeStep_ToEnd.Image = My.Resources.Resources.aft16_control_end_blue
         Me.BTN_TimeStep_ToEnd.Location = New System.Drawing.Point(110, 8)
         Me.BTN_TimeStep_ToEnd.Name = "BTN_TimeStep_ToEnd"
         Me.BTN_TimeStep_ToEnd.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -182,7 +182,7 @@ Partial Class Output_Form
         Me.BTN_TimeStep_ForwardOne.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_TimeStep_ForwardOne.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_TimeStep_ForwardOne.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_TimeStep_ForwardOne.Image = My.Resources.Resources.RENVEVIA16_Control_Play_Blue
+        Me.BTN_TimeStep_ForwardOne.Image = My.Resources.Resources.aft16_control_play_blue
         Me.BTN_TimeStep_ForwardOne.Location = New System.Drawing.Point(92, 8)
         Me.BTN_TimeStep_ForwardOne.Name = "BTN_TimeStep_ForwardOne"
         Me.BTN_TimeStep_ForwardOne.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -198,7 +198,7 @@ Partial Class Output_Form
         Me.BTN_TimeStep_ToBeginning.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_TimeStep_ToBeginning.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_TimeStep_ToBeginning.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_TimeStep_ToBeginning.Image = My.Resources.Resources.RENVEVIA16_Control_Start_Blue
+        Me.BTN_TimeStep_ToBeginning.Image = My.Resources.Resources.aft16_control_start_blue
         Me.BTN_TimeStep_ToBeginning.Location = New System.Drawing.Point(56, 8)
         Me.BTN_TimeStep_ToBeginning.Name = "BTN_TimeStep_ToBeginning"
         Me.BTN_TimeStep_ToBeginning.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -214,7 +214,7 @@ Partial Class Output_Form
         Me.BTN_TimeStep_BackOne.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_TimeStep_BackOne.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_TimeStep_BackOne.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_TimeStep_BackOne.Image = My.Resources.Resources.RENVEVIA16_Control_Back_Blue
+        Me.BTN_TimeStep_BackOne.Image = My.Resources.Resources.aft16_control_back_blue
         Me.BTN_TimeStep_BackOne.Location = New System.Drawing.Point(74, 8)
         Me.BTN_TimeStep_BackOne.Name = "BTN_TimeStep_BackOne"
         Me.BTN_TimeStep_BackOne.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -244,7 +244,7 @@ Partial Class Output_Form
         Me.BTN_TransientGrid_ToEnd.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_TransientGrid_ToEnd.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_TransientGrid_ToEnd.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_TransientGrid_ToEnd.Image = My.Resources.Resources.RENVEVIA16_Control_End_Blue
+        Me.BTN_TransientGrid_ToEnd.Image = My.Resources.Resources.aft16_control_end_blue
         Me.BTN_TransientGrid_ToEnd.Location = New System.Drawing.Point(57, 5)
         Me.BTN_TransientGrid_ToEnd.Name = "BTN_TransientGrid_ToEnd"
         Me.BTN_TransientGrid_ToEnd.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -260,7 +260,7 @@ Partial Class Output_Form
         Me.BTN_TransientGrid_ForwardOne.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_TransientGrid_ForwardOne.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_TransientGrid_ForwardOne.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_TransientGrid_ForwardOne.Image = My.Resources.Resources.RENVEVIA16_Control_Play_Blue
+        Me.BTN_TransientGrid_ForwardOne.Image = My.Resources.Resources.aft16_control_play_blue
         Me.BTN_TransientGrid_ForwardOne.Location = New System.Drawing.Point(39, 5)
         Me.BTN_TransientGrid_ForwardOne.Name = "BTN_TransientGrid_ForwardOne"
         Me.BTN_TransientGrid_ForwardOne.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -276,7 +276,7 @@ Partial Class Output_Form
         Me.BTN_TransientGrid_ToBeginning.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_TransientGrid_ToBeginning.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_TransientGrid_ToBeginning.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_TransientGrid_ToBeginning.Image = My.Resources.Resources.RENVEVIA16_Control_Start_Blue
+        Me.BTN_TransientGrid_ToBeginning.Image = My.Resources.Resources.aft16_control_start_blue
         Me.BTN_TransientGrid_ToBeginning.Location = New System.Drawing.Point(3, 5)
         Me.BTN_TransientGrid_ToBeginning.Name = "BTN_TransientGrid_ToBeginning"
         Me.BTN_TransientGrid_ToBeginning.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -292,7 +292,7 @@ Partial Class Output_Form
         Me.BTN_TransientGrid_BackOne.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_TransientGrid_BackOne.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_TransientGrid_BackOne.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_TransientGrid_BackOne.Image = My.Resources.Resources.RENVEVIA16_Control_Back_Blue
+        Me.BTN_TransientGrid_BackOne.Image = My.Resources.Resources.aft16_control_back_blue
         Me.BTN_TransientGrid_BackOne.Location = New System.Drawing.Point(21, 5)
         Me.BTN_TransientGrid_BackOne.Name = "BTN_TransientGrid_BackOne"
         Me.BTN_TransientGrid_BackOne.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -365,7 +365,7 @@ Partial Class Output_Form
         '
         'LST_Standards
         '
-        Me.RenveviaListCopy1.SetRENVEVIAListCopyEnabled(Me.LST_Standards, True)
+        Me.RenveviaListCopy1.SetAFTListCopyEnabled(Me.LST_Standards, True)
         Me.LST_Standards.BackColor = System.Drawing.SystemColors.Window
         Me.LST_Standards.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.LST_Standards.Cursor = System.Windows.Forms.Cursors.Default
@@ -454,7 +454,7 @@ Partial Class Output_Form
         Me.tb_Zoom100.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Right
         Me.tb_Zoom100.Caption = "100%"
         Me.tb_Zoom100.Id = 10
-        Me.tb_Zoom100.ImageOptions.Image = My.Resources.Resources.RENVEVIA16_Zoom
+        Me.tb_Zoom100.ImageOptions.Image = My.Resources.Resources.aft16_Zoom
         Me.tb_Zoom100.Name = "tb_Zoom100"
         Me.tb_Zoom100.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph
         ToolTipItem1.Text = "Zoom 100%"
@@ -539,7 +539,7 @@ Partial Class Output_Form
         '
         'LST_PFA
         '
-        Me.RenveviaListCopy1.SetRENVEVIAListCopyEnabled(Me.LST_PFA, True)
+        Me.RenveviaListCopy1.SetAFTListCopyEnabled(Me.LST_PFA, True)
         Me.LST_PFA.BackColor = System.Drawing.SystemColors.Window
         Me.LST_PFA.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.LST_PFA.Cursor = System.Windows.Forms.Cursors.Default
@@ -648,7 +648,7 @@ Partial Class Output_Form
         '
         'LST_SonicChoking
         '
-        Me.RenveviaListCopy1.SetRENVEVIAListCopyEnabled(Me.LST_SonicChoking, True)
+        Me.RenveviaListCopy1.SetAFTListCopyEnabled(Me.LST_SonicChoking, True)
         Me.LST_SonicChoking.BackColor = System.Drawing.SystemColors.Window
         Me.LST_SonicChoking.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.LST_SonicChoking.Cursor = System.Windows.Forms.Cursors.Default
@@ -721,7 +721,7 @@ Partial Class Output_Form
         '
         'LST_EventMessagesByTime
         '
-        Me.RenveviaListCopy1.SetRENVEVIAListCopyEnabled(Me.LST_EventMessagesByTime, True)
+        Me.RenveviaListCopy1.SetAFTListCopyEnabled(Me.LST_EventMessagesByTime, True)
         Me.LST_EventMessagesByTime.BackColor = System.Drawing.SystemColors.Window
         Me.LST_EventMessagesByTime.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.LST_EventMessagesByTime.Cursor = System.Windows.Forms.Cursors.Default
@@ -738,7 +738,7 @@ Partial Class Output_Form
         '
         'LST_EventMessagesByJct
         '
-        Me.RenveviaListCopy1.SetRENVEVIAListCopyEnabled(Me.LST_EventMessagesByJct, True)
+        Me.RenveviaListCopy1.SetAFTListCopyEnabled(Me.LST_EventMessagesByJct, True)
         Me.LST_EventMessagesByJct.BackColor = System.Drawing.SystemColors.Window
         Me.LST_EventMessagesByJct.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.LST_EventMessagesByJct.Cursor = System.Windows.Forms.Cursors.Default
@@ -793,7 +793,7 @@ Partial Class Output_Form
         '
         'LST_GeneralOutput
         '
-        Me.RenveviaListCopy1.SetRENVEVIAListCopyEnabled(Me.LST_GeneralOutput, True)
+        Me.RenveviaListCopy1.SetAFTListCopyEnabled(Me.LST_GeneralOutput, True)
         Me.LST_GeneralOutput.BackColor = System.Drawing.SystemColors.Window
         Me.LST_GeneralOutput.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.LST_GeneralOutput.Cursor = System.Windows.Forms.Cursors.Default
@@ -1091,7 +1091,7 @@ Partial Class Output_Form
         '
         'mColDelete
         '
-        Me.mColDelete.Image = My.Resources.Resources.RENVEVIA16_Delete
+        Me.mColDelete.Image = My.Resources.Resources.aft16_Delete
         Me.mColDelete.Name = "mColDelete"
         Me.mColDelete.Size = New System.Drawing.Size(234, 26)
         Me.mColDelete.Text = "Delete Column"
@@ -1103,7 +1103,7 @@ Partial Class Output_Form
         '
         'mNoteAdd
         '
-        Me.mNoteAdd.Image = My.Resources.Resources.RENVEVIA16_NoteAdd
+        Me.mNoteAdd.Image = My.Resources.Resources.AFT16_NoteAdd
         Me.mNoteAdd.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
         Me.mNoteAdd.Name = "mNoteAdd"
         Me.mNoteAdd.Size = New System.Drawing.Size(234, 26)
@@ -1111,7 +1111,7 @@ Partial Class Output_Form
         '
         'mNoteEdit
         '
-        Me.mNoteEdit.Image = My.Resources.Resources.RENVEVIA16_NoteEdit
+        Me.mNoteEdit.Image = My.Resources.Resources.AFT16_NoteEdit
         Me.mNoteEdit.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
         Me.mNoteEdit.Name = "mNoteEdit"
         Me.mNoteEdit.Size = New System.Drawing.Size(234, 26)
@@ -1119,7 +1119,7 @@ Partial Class Output_Form
         '
         'mNoteDelete
         '
-        Me.mNoteDelete.Image = My.Resources.Resources.RENVEVIA16_NoteDelete
+        Me.mNoteDelete.Image = My.Resources.Resources.AFT16_NoteDelete
         Me.mNoteDelete.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
         Me.mNoteDelete.Name = "mNoteDelete"
         Me.mNoteDelete.Size = New System.Drawing.Size(234, 26)
@@ -1127,7 +1127,7 @@ Partial Class Output_Form
         '
         'mNoteCopy
         '
-        Me.mNoteCopy.Image = My.Resources.Resources.RENVEVIA16_NoteCopy
+        Me.mNoteCopy.Image = My.Resources.Resources.AFT16_NoteCopy
         Me.mNoteCopy.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
         Me.mNoteCopy.Name = "mNoteCopy"
         Me.mNoteCopy.Size = New System.Drawing.Size(234, 26)
@@ -1242,7 +1242,7 @@ Partial Class Output_Form
         Me.pnlTabs.Controls.Add(Me.P2)
         Me.pnlTabs.Controls.Add(Me.s1)
         Me.pnlTabs.Controls.Add(Me.P1)
-        Me.pnlTabs.FrameStyle = RENVEVIAPanel.FrameStyleEnum.PictureFrame
+        Me.pnlTabs.FrameStyle = AFTPanel.FrameStyleEnum.PictureFrame
         Me.pnlTabs.GradientAngle = 90.0!
         Me.pnlTabs.GradientButtonHoverDark = System.Drawing.SystemColors.Control
         Me.pnlTabs.GradientButtonHoverLight = System.Drawing.SystemColors.Control
@@ -1265,11 +1265,11 @@ Partial Class Output_Form
         Me.P3.BorderTop = True
         Me.P3.BorderUnderHeader = False
         Me.P3.Caption = "Junctions"
-        Me.P3.CollapsedImage = My.Resources.Resources.RENVEVIA16_ChevronDblDown
+        Me.P3.CollapsedImage = My.Resources.Resources.AFT16_ChevronDblDown
         Me.P3.Controls.Add(Me.TAB_JunctionOutput)
         Me.P3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.P3.ExpandedHeight = 141
-        Me.P3.ExpandedImage = My.Resources.Resources.RENVEVIA16_ChevronDblUp
+        Me.P3.ExpandedImage = My.Resources.Resources.AFT16_ChevronDblUp
         Me.P3.ExpandToFillContainer = False
         Me.P3.FillHeaderWithButton = False
         Me.P3.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1338,11 +1338,11 @@ Partial Class Output_Form
         Me.P2.BorderTop = True
         Me.P2.BorderUnderHeader = False
         Me.P2.Caption = "Pipes"
-        Me.P2.CollapsedImage = My.Resources.Resources.RENVEVIA16_ChevronDblDown
+        Me.P2.CollapsedImage = My.Resources.Resources.AFT16_ChevronDblDown
         Me.P2.Controls.Add(Me.TAB_PipeOutput)
         Me.P2.Dock = System.Windows.Forms.DockStyle.Top
         Me.P2.ExpandedHeight = 64
-        Me.P2.ExpandedImage = My.Resources.Resources.RENVEVIA16_ChevronDblUp
+        Me.P2.ExpandedImage = My.Resources.Resources.AFT16_ChevronDblUp
         Me.P2.ExpandToFillContainer = False
         Me.P2.FillHeaderWithButton = False
         Me.P2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1411,11 +1411,11 @@ Partial Class Output_Form
         Me.P1.BorderTop = False
         Me.P1.BorderUnderHeader = False
         Me.P1.Caption = "General"
-        Me.P1.CollapsedImage = My.Resources.Resources.RENVEVIA16_ChevronDblDown
+        Me.P1.CollapsedImage = My.Resources.Resources.AFT16_ChevronDblDown
         Me.P1.Controls.Add(Me.TAB_GeneralOutput)
         Me.P1.Dock = System.Windows.Forms.DockStyle.Top
         Me.P1.ExpandedHeight = 85
-        Me.P1.ExpandedImage = My.Resources.Resources.RENVEVIA16_ChevronDblUp
+        Me.P1.ExpandedImage = My.Resources.Resources.AFT16_ChevronDblUp
         Me.P1.ExpandToFillContainer = False
         Me.P1.FillHeaderWithButton = False
         Me.P1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

@@ -4,7 +4,7 @@ Imports EGIS.ShapeFileLib
 Imports SharedFunctions.ProcessExplorerCurveFitting
 Imports ParametricDataDotNetStandard
 Imports System.Windows.Forms
-Imports ExcelExportManager
+Imports CodeBase.ExcelExportManager
 Imports ProtectedModule.RENVEVIAModule
 
 

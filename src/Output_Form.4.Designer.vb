@@ -11,12 +11,12 @@ Partial Class Output_Form
     Friend WithEvents TAB_All_Junctions As RENVEVIATabPage
     Friend WithEvents lbltop As Label
     Friend WithEvents Panel1 As Panel
-    Friend WithEvents pnlTabs As RENVEVIAPanel
-    Friend WithEvents P3 As RENVEVIAPanelXpand
+    Friend WithEvents pnlTabs As AFTPanel
+    Friend WithEvents P3 As AFTPanelXpand
     Friend WithEvents s2 As Splitter
-    Friend WithEvents P2 As RENVEVIAPanelXpand
+    Friend WithEvents P2 As AFTPanelXpand
     Friend WithEvents s1 As Splitter
-    Friend WithEvents P1 As RENVEVIAPanelXpand
+    Friend WithEvents P1 As AFTPanelXpand
     Friend WithEvents mQuickGraphUnits As ContextMenuStrip
     Friend WithEvents mQuickGraph As ToolStripMenuItem
     Friend WithEvents mChangeUnits As ToolStripMenuItem
@@ -27,7 +27,7 @@ Partial Class Output_Form
     Public WithEvents BTN_TransientGrid_ToBeginning As Button
     Public WithEvents BTN_TransientGrid_BackOne As Button
     Public WithEvents LBL_Directions As Label
-    Friend WithEvents RenveviaListCopy1 As RENVEVIAListCopy
+    Friend WithEvents RenveviaListCopy1 As AFTListCopy
     Friend WithEvents mPipeHxResultsDiagram As ToolStripMenuItem
     Friend WithEvents mPumpResultsDiagram As ToolStripMenuItem
     Friend WithEvents mValveResultsDiagram As ToolStripMenuItem

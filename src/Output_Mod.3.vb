@@ -161,7 +161,7 @@ Partial Module Output_Mod
         Return LocalIndex
     End Function
 
-    Friend Function GetTabIndex(ByRef LocalTab As AFTTab, Optional ByRef TabTag As Integer = -9999, Optional ByRef TabName As String = "") As Integer
+    Friend Function GetTabIndex(ByRef LocalTab As RENVEVIATab, Optional ByRef TabTag As Integer = -9999, Optional ByRef TabName As String = "") As Integer
 
         'Given a tab, this function finds the tab index with the specified tag value. It simply returns the tab index
         ' if no tag value is passed to the function

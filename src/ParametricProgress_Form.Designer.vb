@@ -135,7 +135,7 @@ Partial Class ParametricProgress_Form
         Me.BTN_Cancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Cancel.FlatAppearance.BorderColor = System.Drawing.SystemColors.ControlDarkDark
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(10, 624)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -150,7 +150,7 @@ Partial Class ParametricProgress_Form
         Me.BTN_Close.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_Close.Image = My.Resources.Resources.aft16_close
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(719, 624)
         Me.BTN_Close.Name = "BTN_Close"

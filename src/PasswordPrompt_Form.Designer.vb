@@ -18,7 +18,7 @@ Partial Class PasswordPrompt_Form
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
-    Friend WithEvents PNL_Options As RENVEVIAPanel
+    Friend WithEvents PNL_Options As AFTPanel
     Public WithEvents OPT_Password As System.Windows.Forms.RadioButton
     Friend WithEvents PNL_Buttons As System.Windows.Forms.Panel
     Public WithEvents BTN_OK As System.Windows.Forms.Button
@@ -33,7 +33,7 @@ Partial Class PasswordPrompt_Form
         Me.Label1 = New System.Windows.Forms.Label()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
-        Me.PNL_Options = New RENVEVIAPanel()
+        Me.PNL_Options = New AFTPanel()
         Me.OPT_ReadOnly = New System.Windows.Forms.RadioButton()
         Me.CHK_PasswordVisible = New System.Windows.Forms.CheckBox()
         Me.PNL_Buttons = New System.Windows.Forms.Panel()
@@ -80,7 +80,7 @@ Partial Class PasswordPrompt_Form
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(173, 4)
         Me.BTN_OK.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
@@ -98,7 +98,7 @@ Partial Class PasswordPrompt_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(269, 4)
         Me.BTN_Cancel.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)

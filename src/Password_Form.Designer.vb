@@ -22,7 +22,7 @@ Partial Class Password_Form
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.PNL_Options = New CodeBase.RENVEVIAPanel()
+        Me.PNL_Options = New CodeBase.AFTPanel()
         Me.LBL_ExistingPassword = New System.Windows.Forms.Label()
         Me.TXT_ExistingPassword = New System.Windows.Forms.TextBox()
         Me.LBL_Password = New System.Windows.Forms.Label()
@@ -207,7 +207,7 @@ Partial Class Password_Form
         Me.BTN_OK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.BTN_OK.Enabled = False
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(120, 3)
         Me.BTN_OK.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
@@ -225,7 +225,7 @@ Partial Class Password_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(216, 3)
         Me.BTN_Cancel.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
@@ -269,7 +269,7 @@ Partial Class Password_Form
     Friend WithEvents LBL_ConfirmPassword As Label
     Friend WithEvents CHK_PasswordVisible As CheckBox
     Friend WithEvents LBL_PasswordsDoNotMatch As Label
-    Friend WithEvents PNL_Options As RENVEVIAPanel
+    Friend WithEvents PNL_Options As AFTPanel
     Friend WithEvents CHK_AllowREADONLY As CheckBox
     Friend WithEvents PNL_Buttons As Panel
     Public WithEvents BTN_OK As Button

@@ -86,16 +86,13 @@ Partial Friend Class Pipe_Form
     Friend WithEvents BTN_DAManager As System.Windows.Forms.Button
     Friend WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents GRD_Equivalent_Lengths As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Friend WithEvents TXT_EquivLength_TotalAdj As System.Windows.Forms.TextBox
     Friend WithEvents LBL_EquivLength_TotalAdj As System.Windows.Forms.Label
-    Friend WithEvents TXT_EquivLength_User As System.Windows.Forms.TextBox
     Friend WithEvents LBL_EquivLength_User As System.Windows.Forms.Label
     Friend WithEvents LBL_EquivLength_Units As System.Windows.Forms.Label
     Friend WithEvents LBL_EquivLength_TotalAdj_Units As System.Windows.Forms.Label
     Friend WithEvents LBL_EquivLength_User_Units As System.Windows.Forms.Label
     Friend WithEvents BTN_ClearAllEquivLength As System.Windows.Forms.Button
-    Friend WithEvents PNL_SizeLineGraphic As RENVEVIAPanel
+    Friend WithEvents PNL_SizeLineGraphic As AFTPanel
     Friend WithEvents FRM_AmbientConditions As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_AmbientFluid As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_Water As System.Windows.Forms.RadioButton
@@ -108,7 +105,7 @@ Partial Friend Class Pipe_Form
     Friend WithEvents mChangeMaxDataPoints As ToolStripMenuItem
     Friend WithEvents CMB_RockSoilModRigidityUnits As SelteVel
     Friend WithEvents LBL_RockSoilModRigidity As Label
-    Friend WithEvents BTN_EditElevGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditElevGrid As AFTButtonSplit
     Friend WithEvents FRM_Tracing As GroupBox
     Friend WithEvents CMB_TracingPower As SelteVel
     Friend WithEvents LBL_TracingTurnsPer As Label
@@ -125,7 +122,7 @@ Partial Friend Class Pipe_Form
     Friend WithEvents LBL_XTS_NoHT As Label
     Friend WithEvents TXT_TemperatureOverrideValue As TextBox
     Friend WithEvents CMB_TemperatureOverrideUnits As SelteVel
-    Friend WithEvents FRM_TemperatureOverride As RENVEVIACheckedGroupBox
+    Friend WithEvents FRM_TemperatureOverride As AFTCheckedGroupBox
     Friend WithEvents BTN_TemperatureOverrideHelp As Button
     Friend WithEvents LBL_ConstHeatFluxMsg As Label
     ''' <summary>
@@ -143,7 +140,6 @@ Partial Friend Class Pipe_Form
     Friend WithEvents LBL_EquivLengthUnits As Label
     Friend WithEvents LBL_UseEquivalentLengths As Label
     Friend WithEvents LBL_UseKFactors As Label
-    Friend WithEvents TXT_EquivLength_Total As TextBox
     Friend WithEvents LBL_WavespeedIncrease As Label
     Friend WithEvents LBL_WavespeedIncreaseUnits As Label
     Friend WithEvents BTN_Help_Wavespeed As Button

@@ -12,7 +12,7 @@ Partial Class PipeFittingLoss_Form
     Public WithEvents LBL_TitleTotalK_Valves As System.Windows.Forms.Label
     Public WithEvents LBL_TotalK_Valves As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Valves As AFTTabPage
+    Public WithEvents TAB_Valves As RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_CheckValves As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_CheckValves As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_CheckValves As System.Windows.Forms.RadioButton
@@ -30,7 +30,7 @@ Partial Class PipeFittingLoss_Form
     Public WithEvents IMG_Component_CheckValves As System.Windows.Forms.PictureBox
     Public WithEvents LBL_LossK_CheckValves As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_CheckValves As AFTTabPage
+    Public WithEvents TAB_CheckValves As RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_Orifices As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_Orifices As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_Orifices As System.Windows.Forms.RadioButton

@@ -5,7 +5,7 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Friend Class PipeFittingLoss_Form
     Inherits System.Windows.Forms.Form
 
-    Private Sub ChngQuantity(ByRef List1 As CodeBase.AFTListBox, ByVal NewQuantity As String)
+    Private Sub ChngQuantity(ByRef List1 As CodeBase.RENVEVIAListBox, ByVal NewQuantity As String)
         Dim FullLine As String
         Dim Index As Integer
         Dim Parts() As String
@@ -14,17 +14,17 @@ Partial Friend Class PipeFittingLoss_Form
         'Change first occurence of item with this name
         If List1.SelectedIndex < 0 Then Exit Sub
 
-        FullLine = List1.AFTListSelectedNameText
+        FullLine = List1.RENVEVIAListSelectedNameText
         ' The index is looked up from the text, so with duplicate lines the first match is
         ' changed, which may not be the selected line.
-        Index = List1.AFTListGetIndex(FullLine)
+        Index = List1.RENVEVIAListGetIndex(FullLine)
 
         Parts = FullLine.Split(CChar(vbTab))
         ' Only entries of exactly three tab-separated fields, with quantity last, are changed; any
         ' other shape is left as is.
         If Parts.Length = 3 Then
             NewName = Parts(0) & vbTab & Parts(1) & vbTab & NewQuantity.Trim
-            List1.AFTListChangeNameText(Index, NewName)
+            List1.RENVEVIAListChangeNameText(Index, NewName)
         End If
     End Sub
 
@@ -105,11 +105,11 @@ Partial Friend Class PipeFittingLoss_Form
     End Sub
 
     Private Sub CMB_OtherTypes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_OtherTypes.SelectedIndexChanged
-        ShowTypesFromCombo(GRD_AddLoss_Others, CMB_OtherTypes.AFTListSelectedValue)
+        ShowTypesFromCombo(GRD_AddLoss_Others, CMB_OtherTypes.RENVEVIAListSelectedValue)
     End Sub
 
     Private Sub CMB_ValveTypes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_ValveTypes.SelectedIndexChanged
-        ShowTypesFromCombo(GRD_AddLoss_Valves, CMB_ValveTypes.AFTListSelectedValue)
+        ShowTypesFromCombo(GRD_AddLoss_Valves, CMB_ValveTypes.RENVEVIAListSelectedValue)
     End Sub
 
     Private Sub CurrentAC_K()
@@ -199,7 +199,7 @@ Partial Friend Class PipeFittingLoss_Form
 
     End Sub
 
-    Private Function Get_K(ByRef List1 As CodeBase.AFTListBox, ByVal Index As Integer) As Single
+    Private Function Get_K(ByRef List1 As CodeBase.RENVEVIAListBox, ByVal Index As Integer) As Single
         Dim LookupStr As String
         Dim Pos1 As Integer
         Dim Pos2 As Integer
@@ -209,7 +209,7 @@ Partial Friend Class PipeFittingLoss_Form
         ' A negative index or an empty name returns the default 0.
         If Index < 0 Then Exit Function
 
-        LookupStr = List1.AFTList(Index).Name.Trim
+        LookupStr = List1.RENVEVIAList(Index).Name.Trim
 
         Pos1 = LookupStr.Length - 1
         Pos2 = LookupStr.Length - 1
@@ -519,7 +519,7 @@ Partial Friend Class PipeFittingLoss_Form
         CMB_AreaChangeAngle.BindStart()
         ' Gives 35 angles, 5 to 175 degrees.
         For i = 5 To 175 Step 5
-            CMB_AreaChangeAngle.AFTListAdd(ToSTR(i), -1)
+            CMB_AreaChangeAngle.RENVEVIAListAdd(ToSTR(i), -1)
         Next
         CMB_AreaChangeAngle.BindEnd()
         ' Selecting 5 degrees raises SelectedIndexChanged when the index actually changes, which
@@ -541,21 +541,21 @@ Partial Friend Class PipeFittingLoss_Form
             ' drifting just past the last step, so 0.95 is still listed. Format rounds the drift
             ' away. This range gives 19 values, 0.05 to 0.95, and the default is the last one.
             For AreaRatio = 0.05 To 0.96 Step 0.05
-                CMB_AreaChangeAreaRatio.AFTListAdd(Format(AreaRatio, "0.00"), -1)
+                CMB_AreaChangeAreaRatio.RENVEVIAListAdd(Format(AreaRatio, "0.00"), -1)
             Next AreaRatio
             CMB_AreaChangeAreaRatio.BindEnd()
-            CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+            CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.RENVEVIAList.Count - 1
         ElseIf OPT_AreaChangeType_Cont_to_PipeArea.Checked Or OPT_AreaChangeType_Exp_to_LargerArea.Checked Then
             ' Three ranges give 64 entries: 1.05 to 2.00 by 0.05, 2.10 to 4.00 by 0.1, and 4.25 to
             ' 10.00 by 0.25. The default is 1.05.
             For AreaRatio = 1.05 To 2.01 Step 0.05
-                CMB_AreaChangeAreaRatio.AFTListAdd(Format(AreaRatio, "0.00"), -1)
+                CMB_AreaChangeAreaRatio.RENVEVIAListAdd(Format(AreaRatio, "0.00"), -1)
             Next AreaRatio
             For AreaRatio = 2.1 To 4.01 Step 0.1
-                CMB_AreaChangeAreaRatio.AFTListAdd(Format(AreaRatio, "0.00"), -1)
+                CMB_AreaChangeAreaRatio.RENVEVIAListAdd(Format(AreaRatio, "0.00"), -1)
             Next AreaRatio
             For AreaRatio = 4.25 To 10.01 Step 0.25
-                CMB_AreaChangeAreaRatio.AFTListAdd(Format(AreaRatio, "0.00"), -1)
+                CMB_AreaChangeAreaRatio.RENVEVIAListAdd(Format(AreaRatio, "0.00"), -1)
             Next AreaRatio
             CMB_AreaChangeAreaRatio.BindEnd()
             CMB_AreaChangeAreaRatio.SelectedIndex = 0

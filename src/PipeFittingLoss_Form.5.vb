@@ -55,10 +55,10 @@ Partial Friend Class PipeFittingLoss_Form
 				If mvarCatCount(aCat) > 0 Then
 					' A blank line with item data -1 separates sections; none is added before the
 					' first one.
-					If .AFTList.Count > 0 Then .AFTListAdd("", -1)
+					If .RENVEVIAList.Count > 0 Then .RENVEVIAListAdd("", -1)
 					' The header's item data is the negated category, which keeps it apart from
 					' fitting IDs and the -1 separator.
-					.AFTListAdd(CommonStrings.ToUpperAFT(AddLossMgr.GetAddLossCatText(aCat, 0)),
+					.RENVEVIAListAdd(CommonStrings.ToUpperAFT(AddLossMgr.GetAddLossCatText(aCat, 0)),
 					 -aCat)
 					Select Case aCat
 
@@ -94,7 +94,7 @@ Partial Friend Class PipeFittingLoss_Form
 											TitleLine = TitleLine & vbTab & qty
 											TitleLine = TitleLine & vbTab & Format(GRD_AddLoss_CheckValves.Cell(CellPropertySettings.flexcpData, itm, 2), "###0.00")
 										End If
-										.AFTListAdd("    " & TitleLine, addlossID)
+										.RENVEVIAListAdd("    " & TitleLine, addlossID)
 										' Only bends, valves and check valves test for a Darby 3K
 										' source.
 										If AddLossMgr.AddLossItem(addlossID).Source = FittingLossItem.addlossSourceEnum.addlossSourceDarby3K Then
@@ -127,7 +127,7 @@ Partial Friend Class PipeFittingLoss_Form
 											TitleLine = TitleLine & vbTab & qty
 											TitleLine = TitleLine & vbTab & Format(GRD_AddLoss_Bends.Cell(CellPropertySettings.flexcpData, itm, 2), "###0.00")
 										End If
-										.AFTListAdd("    " & TitleLine, addlossID)
+										.RENVEVIAListAdd("    " & TitleLine, addlossID)
 										If AddLossMgr.AddLossItem(addlossID).Source = FittingLossItem.addlossSourceEnum.addlossSourceDarby3K Then
 											hasDynamicK = True
 										End If ' darby3k
@@ -156,7 +156,7 @@ Partial Friend Class PipeFittingLoss_Form
 											TitleLine = TitleLine & vbTab & qty
 											TitleLine = TitleLine & vbTab & Format(GRD_AddLoss_EntranceExits.Cell(CellPropertySettings.flexcpData, itm, 2), "###0.00")
 										End If
-										.AFTListAdd("    " & TitleLine, addlossID)
+										.RENVEVIAListAdd("    " & TitleLine, addlossID)
 									End If ' is fitting
 								End If ' cinteger
 							Next
@@ -172,7 +172,7 @@ Partial Friend Class PipeFittingLoss_Form
 										TitleLine = TitleLine & vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
 										TitleLine = TitleLine & vbTab & GRD_AddLoss_Flanges.TextMatrix(itm, 1)
 										TitleLine = TitleLine & vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
-										.AFTListAdd("    " & TitleLine, addlossID)
+										.RENVEVIAListAdd("    " & TitleLine, addlossID)
 									End If ' is fitting
 								End If ' cinteger
 							Next
@@ -199,7 +199,7 @@ Partial Friend Class PipeFittingLoss_Form
 											TitleLine = TitleLine & vbTab & qty
 											TitleLine = TitleLine & vbTab & Format(GRD_AddLoss_Orifices.Cell(CellPropertySettings.flexcpData, itm, 2), "###0.00")
 										End If
-										.AFTListAdd("    " & TitleLine, addlossID)
+										.RENVEVIAListAdd("    " & TitleLine, addlossID)
 									End If ' is fitting
 								End If ' cinteger
 							Next
@@ -237,7 +237,7 @@ Partial Friend Class PipeFittingLoss_Form
 												TitleLine = TitleLine & vbTab & Format(GRD_AddLoss_Others.Cell(CellPropertySettings.flexcpData, itm, 2), "###0.00")
 											End If
 										End If
-										.AFTListAdd("    " & TitleLine, addlossID)
+										.RENVEVIAListAdd("    " & TitleLine, addlossID)
 
 									End If ' is fitting
 								End If ' cinteger
@@ -267,7 +267,7 @@ Partial Friend Class PipeFittingLoss_Form
 											TitleLine = TitleLine & vbTab & qty
 											TitleLine = TitleLine & vbTab & Format(GRD_AddLoss_Valves.Cell(CellPropertySettings.flexcpData, itm, 2), "###0.00")
 										End If
-										.AFTListAdd("    " & TitleLine, addlossID)
+										.RENVEVIAListAdd("    " & TitleLine, addlossID)
 										If AddLossMgr.AddLossItem(addlossID).Source = FittingLossItem.addlossSourceEnum.addlossSourceDarby3K Then
 											hasDynamicK = True
 										End If ' darby3k
@@ -281,19 +281,19 @@ Partial Friend Class PipeFittingLoss_Form
 
 			' Add the special pipe losses
 			If mvarCatCount(FittingLossItem.addlossCatEnum.addlossCatSpecial) > 0 Then
-				If .AFTList.Count > 0 Then .AFTListAdd("", -1)
-				.AFTListAdd(CommonStrings.ToUpperAFT(AddLossMgr.GetAddLossCatText(FittingLossItem.addlossCatEnum.addlossCatSpecial, 1)),
+				If .RENVEVIAList.Count > 0 Then .RENVEVIAListAdd("", -1)
+				.RENVEVIAListAdd(CommonStrings.ToUpperAFT(AddLossMgr.GetAddLossCatText(FittingLossItem.addlossCatEnum.addlossCatSpecial, 1)),
 				 ACStartTag)
 				For itm = 0 To LST_PipeLosses.Items.Count - 1
 					qty = GetQuantity(LST_PipeLosses, itm)
 					' Despite its name, KperUnit here holds the row total. A K of 0.80 with a
 					' quantity of 2 shows 1.60, and only that one number follows the name.
 					KperUnit = Get_K(LST_PipeLosses, itm) * qty
-					TitleLine = LST_PipeLosses.AFTList(itm).Name & vbTab & Format(KperUnit, "###0.00")
+					TitleLine = LST_PipeLosses.RENVEVIAList(itm).Name & vbTab & Format(KperUnit, "###0.00")
 					' Special-loss entries are tagged ACStartTag + index + 1, so the first pipe
 					' loss gets -9998. That keeps them apart from the -9999 header, the -1
 					' separators and the -aCat section headers.
-					.AFTListAdd("    " & TitleLine, ACStartTag + itm + 1)
+					.RENVEVIAListAdd("    " & TitleLine, ACStartTag + itm + 1)
 				Next
 			End If
 

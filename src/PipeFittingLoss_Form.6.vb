@@ -186,14 +186,14 @@ Partial Friend Class PipeFittingLoss_Form
         ' Pipe loss list entries take four colon-separated fields, unlike the two-field grid
         ' tokens: list Value, quantity, angle and AR. Angle and AR are parsed back out of the
         ' item's display Name, so changing that Name format changes what is written here.
-        If LST_PipeLosses.AFTList.Count > 0 Then
+        If LST_PipeLosses.RENVEVIAList.Count > 0 Then
             With LST_PipeLosses
-                For i = 0 To (.AFTList.Count - 1)
+                For i = 0 To (.RENVEVIAList.Count - 1)
                     If Not String.IsNullOrEmpty(TempString) Then TempString = TempString & " "
-                    TempString = TempString & ToSTR(LST_PipeLosses.AFTList.Item(i).Value)
+                    TempString = TempString & ToSTR(LST_PipeLosses.RENVEVIAList.Item(i).Value)
                     TempString = TempString & ":" & ToSTR(GetQuantity(LST_PipeLosses, i))
-                    TempString = TempString & ":" & CDecimalWrite(ToSTR(GetAngleInStr(LST_PipeLosses.AFTList.Item(i).Name)))
-                    TempString = TempString & ":" & CDecimalWrite(ToSTR(GetARInStr(LST_PipeLosses.AFTList.Item(i).Name)))
+                    TempString = TempString & ":" & CDecimalWrite(ToSTR(GetAngleInStr(LST_PipeLosses.RENVEVIAList.Item(i).Name)))
+                    TempString = TempString & ":" & CDecimalWrite(ToSTR(GetARInStr(LST_PipeLosses.RENVEVIAList.Item(i).Name)))
                 Next i
             End With
         End If
@@ -237,7 +237,7 @@ Partial Friend Class PipeFittingLoss_Form
         If Not IsNothing(LST_Summary.DataSource) Then
             ' Deleting requires a selected entry that has non-empty name text and a non-negative
             ' value. Otherwise the button stays disabled.
-            If String.IsNullOrEmpty(LST_Summary.AFTListSelectedNameText) OrElse LST_Summary.AFTListSelectedValue < 0 Then
+            If String.IsNullOrEmpty(LST_Summary.RENVEVIAListSelectedNameText) OrElse LST_Summary.RENVEVIAListSelectedValue < 0 Then
                 BTN_DeleteSummary.Enabled = False
             Else
                 BTN_DeleteSummary.Enabled = True
@@ -273,7 +273,7 @@ Partial Friend Class PipeFittingLoss_Form
         tabStops(1) = 305
         tabStops(2) = 330
 
-        tempInt = SetTabStopsInAFTListBox(LST_PipeLosses, tabStops)
+        tempInt = SetTabStopsInRENVEVIAListBox(LST_PipeLosses, tabStops)
 
         ' The summary list uses wider tab stops than the pipe loss list, so its columns sit
         ' further right.
@@ -281,7 +281,7 @@ Partial Friend Class PipeFittingLoss_Form
         tabStops(1) = 345
         tabStops(2) = 385
 
-        tempInt = SetTabStopsInAFTListBox(LST_Summary, tabStops)
+        tempInt = SetTabStopsInRENVEVIAListBox(LST_Summary, tabStops)
 
     End Sub
 

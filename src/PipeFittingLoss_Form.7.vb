@@ -245,12 +245,12 @@ Partial Friend Class PipeFittingLoss_Form
                                     ' The list row text is description, tab, K, tab, count, with
                                     ' Index kept as the item's data. The area change total read
                                     ' from the list further down depends on this layout.
-                                    LST_PipeLosses.AFTListAdd("Contraction to Smaller Area, " & NewLine _
+                                    LST_PipeLosses.RENVEVIAListAdd("Contraction to Smaller Area, " & NewLine _
                                     & ", AR=" & ToSTR(KValue) & vbTab & KString & vbTab & ToSTR(Num), Index)
                                 Case 2 'Expansion to Larger pipe area
                                     KFactor = Calc_PipeAreaChange_K(Index, XSect, KValue)
                                     KString = Format(KFactor, "###0.00")
-                                    LST_PipeLosses.AFTListAdd("Expansion to Pipe Area, " & NewLine _
+                                    LST_PipeLosses.RENVEVIAListAdd("Expansion to Pipe Area, " & NewLine _
                                     & ", AR=" & ToSTR(KValue) & vbTab & KString & vbTab & ToSTR(Num), Index)
                                 Case 3 'Contraction to Smaller Pipe
                                     ' For entries 3 and 4, K is divided by the square of the area
@@ -259,12 +259,12 @@ Partial Friend Class PipeFittingLoss_Form
                                     ' infinity or NaN rather than an error.
                                     KFactor = Calc_PipeAreaChange_K(Index, XSect, KValue) / (KValue ^ 2)
                                     KString = Format(KFactor, "###0.00")
-                                    LST_PipeLosses.AFTListAdd("Contraction to Pipe Area, " & NewLine _
+                                    LST_PipeLosses.RENVEVIAListAdd("Contraction to Pipe Area, " & NewLine _
                                     & ", AR=" & ToSTR(KValue) & vbTab & KString & vbTab & ToSTR(Num), Index)
                                 Case 4 'Expansion to Larger Pipe
                                     KFactor = Calc_PipeAreaChange_K(Index, XSect, KValue) / (KValue ^ 2)
                                     KString = Format(KFactor, "###0.00")
-                                    LST_PipeLosses.AFTListAdd("Expansion to Larger Area, " & NewLine _
+                                    LST_PipeLosses.RENVEVIAListAdd("Expansion to Larger Area, " & NewLine _
                                     & ", AR=" & ToSTR(KValue) & vbTab & KString & vbTab & ToSTR(Num), Index)
                             End Select
                         ' Entry 800 carries the additional loss value in XSect, not an angle.

@@ -28,16 +28,16 @@ Partial Friend Class PipeFittingLoss_Form
             ' The index is saved before removal, so the item that slides into this slot becomes
             ' selected and the selection does not jump to the top.
             Index = LST_PipeLosses.SelectedIndex
-            LST_PipeLosses.AFTList.RemoveAt(LST_PipeLosses.SelectedIndex)
-            If Index <= LST_PipeLosses.AFTList.Count - 1 Then
+            LST_PipeLosses.RENVEVIAList.RemoveAt(LST_PipeLosses.SelectedIndex)
+            If Index <= LST_PipeLosses.RENVEVIAList.Count - 1 Then
                 LST_PipeLosses.SelectedIndex = Index
             Else
                 ' The last entry was removed, so the selection moves to the new last entry. When
                 ' the list is empty, quantity editing is turned off, because
                 ' TXT_EditQuant_TextChanged relies on BTN_DeleteLoss.Enabled to know whether an
                 ' item exists.
-                If LST_PipeLosses.AFTList.Count > 0 Then
-                    LST_PipeLosses.SelectedIndex = LST_PipeLosses.AFTList.Count - 1
+                If LST_PipeLosses.RENVEVIAList.Count > 0 Then
+                    LST_PipeLosses.SelectedIndex = LST_PipeLosses.RENVEVIAList.Count - 1
                 Else
                     BTN_DeleteLoss.Enabled = False
                     TXT_EditQuant.Text = ""
@@ -479,7 +479,7 @@ Partial Friend Class PipeFittingLoss_Form
                     ' If the old ratio is not in the new list, this type falls back to the last
                     ' entry. The pipe-area contraction and larger-area expansion handlers fall
                     ' back to the first entry instead.
-                    If .SelectedIndex < 0 Then .SelectedIndex = .AFTList.Count - 1
+                    If .SelectedIndex < 0 Then .SelectedIndex = .RENVEVIAList.Count - 1
                 End With
             Else
                 ' K is only recalculated here when no ratio had been chosen. When a ratio is
@@ -509,7 +509,7 @@ Partial Friend Class PipeFittingLoss_Form
             If String.IsNullOrEmpty(ACR) = False Then
                 With .CMB_AreaChangeAreaRatio
                     .SelectedIndex = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, ACR)
-                    If .SelectedIndex < 0 Then .SelectedIndex = .AFTList.Count - 1
+                    If .SelectedIndex < 0 Then .SelectedIndex = .RENVEVIAList.Count - 1
                 End With
             Else
                 .CurrentAC_K()

@@ -23,7 +23,7 @@ Partial Class PipeFittingLoss_Form
     Public WithEvents BTN_Editor As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteSummary As System.Windows.Forms.Button
     Public WithEvents BTN_Clear As System.Windows.Forms.Button
-    Public WithEvents LST_Summary As AFTListBox
+    Public WithEvents LST_Summary As RENVEVIAListBox
     Public WithEvents LBL_Diameter_Feet As System.Windows.Forms.Label
     Public WithEvents LBL_PipeSpec As System.Windows.Forms.Label
     Public WithEvents LBL_PipeName As System.Windows.Forms.Label
@@ -44,7 +44,7 @@ Partial Class PipeFittingLoss_Form
     Public WithEvents LBL_LossHeader As System.Windows.Forms.Label
     Public WithEvents LBL_TotalHeader As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Summary As AFTTabPage
+    Public WithEvents TAB_Summary As RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_Bends As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_Bends As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_Bends As System.Windows.Forms.RadioButton
@@ -60,12 +60,12 @@ Partial Class PipeFittingLoss_Form
     Public WithEvents LBL_TitleTotalK_Bends As System.Windows.Forms.Label
     Public WithEvents LBL_TotalK_Bends As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Bends As AFTTabPage
+    Public WithEvents TAB_Bends As RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_Valves As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_Valves As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_Valves As System.Windows.Forms.RadioButton
     Public WithEvents CHK_Valve_User As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_ValveTypes As AFTComboBox
+    Public WithEvents CMB_ValveTypes As RENVEVIAComboBox
     Public WithEvents CHK_Valve_Miller As System.Windows.Forms.CheckBox
     Public WithEvents CHK_Valve_Idelchik As System.Windows.Forms.CheckBox
     Public WithEvents CHK_Valve_Crane As System.Windows.Forms.CheckBox

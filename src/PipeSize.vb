@@ -838,11 +838,11 @@ Class PipeSize
         Dim Index As Integer
 
         If EXE_Mode Then On Error Resume Next
-        TypeName_Renamed = ToUpperRENVEVIA(TypeName_Renamed)
+        TypeName_Renamed = ToUpperAFT(TypeName_Renamed)
         ReturnValue = 0
 
         For Index = 1 To mvarNumTypes
-            If MSTMatch(TypeName_Renamed, ToUpperRENVEVIA(mvarPipeType(Index).Name)) Then
+            If MSTMatch(TypeName_Renamed, ToUpperAFT(mvarPipeType(Index).Name)) Then
                 ReturnValue = Index
                 Exit For
             End If

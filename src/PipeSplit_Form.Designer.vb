@@ -35,7 +35,7 @@ Partial Class PipeSplit_Form
         Me.LBL_0 = New System.Windows.Forms.Label()
         Me.LBL_PipeEnd = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.TRB_PipePercentage = New CodeBase.RENVEVIATrackBar()
+        Me.TRB_PipePercentage = New CodeBase.AFTTrackBar()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -51,7 +51,7 @@ Partial Class PipeSplit_Form
         'BTN_OK
         '
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(30, 185)
         Me.BTN_OK.Name = "BTN_OK"
@@ -64,7 +64,7 @@ Partial Class PipeSplit_Form
         '
         Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.ButtonFace
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(125, 185)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -184,7 +184,7 @@ Partial Class PipeSplit_Form
         Me.TRB_PipePercentage.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TRB_PipePercentage.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TRB_PipePercentage.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TRB_PipePercentage.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TRB_PipePercentage.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TRB_PipePercentage.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TRB_PipePercentage.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TRB_PipePercentage.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -240,7 +240,7 @@ Partial Class PipeSplit_Form
     Friend WithEvents LBL_pipeA As System.Windows.Forms.Label
     Friend WithEvents LBL_pipeB As System.Windows.Forms.Label
     Friend WithEvents TXT_PercentageB As System.Windows.Forms.TextBox
-    Friend WithEvents TRB_PipePercentage As CodeBase.RENVEVIATrackBar
+    Friend WithEvents TRB_PipePercentage As CodeBase.AFTTrackBar
     Friend WithEvents LBL_0 As System.Windows.Forms.Label
     Friend WithEvents LBL_PipeEnd As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox

@@ -195,13 +195,13 @@ Partial Friend Class Pipe_Cls
                 If ((OrigFileAppNum = appNumbers.appNumberFathom) And (OrigFileVer = 8.0)) Then
                     ' For example, type "10" becomes "10S" only when the unchanged
                     ' material/size/type combination is not found in the database.
-                    If ToUpperRENVEVIA(MaterialType.Substring(MaterialType.Length - 1)) <> "S" Then
+                    If ToUpperAFT(MaterialType.Substring(MaterialType.Length - 1)) <> "S" Then
                         If Not IsPipeMSTInDatabase(Material, Size, MaterialType) Then
                             MaterialType = MaterialType & "S" 'only if pipe size/type doesn't exist for schedule 10S because we alter what they saw in earlier versions of the model so be safe and wait to see if the schedule 10S pipe is updated in a later 8.0 release
                         End If
                     End If
                 ElseIf ((OrigFileAppNum = appNumbers.appNumberCurrent) And (Common_Mod.GetAppNumber = 1) And (Common_Mod.GetAppVersion = 8.0)) Then
-                    If ToUpperRENVEVIA(MaterialType.Substring(MaterialType.Length - 1)) <> "S" Then
+                    If ToUpperAFT(MaterialType.Substring(MaterialType.Length - 1)) <> "S" Then
                         If Not IsPipeMSTInDatabase(Material, Size, MaterialType) Then
                             MaterialType = MaterialType & "S" 'only if pipe size/type doesn't exist for schedule 10S because we alter what they saw in earlier versions of the model so be safe and wait to see if the schedule 10S pipe is updated in a later 8.0 release
                         End If

@@ -12,7 +12,7 @@ Imports C1.Win.C1FlexGrid
 
 
 Partial Friend Class Pipe_Cls
-    Private mGoPipe As New RENVEVIAView_Pipe("")
+    Private mGoPipe As New AFTView_Pipe("")
     ' Actual X, Y, and Z Locations of the Pipe (before translation to origin for
     ' the drawing) and before rotation to make sure that the line is vertical or
     ' horizontal)

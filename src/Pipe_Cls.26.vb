@@ -86,8 +86,8 @@ Partial Friend Class Pipe_Cls
 				vertexArr(j) = mGoPipe.RealLink.GetPoint(i)
 				i += 1
 			Next j
-			mGoPipe = New RENVEVIAView_Pipe("")
-			mGoPipe.RENVEVIAPipe = Me
+			mGoPipe = New AFTView_Pipe("")
+			mGoPipe.AFTPipe = Me
 			
 			For j As Integer = 0 To vertexArr.Length - 1
 				mGoPipe.RealLink.AddPoint(vertexArr(j))

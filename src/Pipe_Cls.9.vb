@@ -404,7 +404,7 @@ Partial Friend Class Pipe_Cls
 		
 	End Function
 	
-	Friend Sub ShowSpecWindowStatus(ByRef LocalListBox As AFTListBox)
+	Friend Sub ShowSpecWindowStatus(ByRef LocalListBox As RENVEVIAListBox)
 		
 		Dim j As Integer
 		Dim PropString As String
@@ -438,10 +438,10 @@ Partial Friend Class Pipe_Cls
 		With LocalListBox
 			.BindStart()
 			If (j = 0) Then
-				.AFTListAdd("   " & tempPropDefStrings(0).Trim, -1)
+				.RENVEVIAListAdd("   " & tempPropDefStrings(0).Trim, -1)
 			Else
 				For i = 1 To j Step 1
-					.AFTListAdd(Format(i, " #0") & ")   " & tempPropDefStrings(i).Trim, -1)
+					.RENVEVIAListAdd(Format(i, " #0") & ")   " & tempPropDefStrings(i).Trim, -1)
 				Next i
 			End If
 			.BindEnd()

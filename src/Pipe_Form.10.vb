@@ -23,7 +23,6 @@ Partial Friend Class Pipe_Form
 #Region "Controls"
 
     Public WithEvents FRM_Insulation As System.Windows.Forms.Panel
-    Public WithEvents CMB_ResistanceGeometry As AFTComboBox
     Public WithEvents BTN_LoadDefaultheatTransferData As System.Windows.Forms.Button
     Public WithEvents LBL_AmbientTemperature As System.Windows.Forms.Label
     Public WithEvents LBL_Resistance As System.Windows.Forms.Label
@@ -343,9 +342,9 @@ Partial Friend Class Pipe_Form
                 ' any other model, rebuilds it. The test reads the model combo's selected value,
                 ' not the HeatTransferModel argument, so the two must agree for the skip to behave
                 ' as intended.
-                If (CMB_HeatTransferModel.AFTListSelectedValue() = HT.FixedConvection And (LastHTModelType = HT.BoundaryLayer Or LastHTModelType = HT.FluxTempProfile)) _
-                 Or (CMB_HeatTransferModel.AFTListSelectedValue() = HT.BoundaryLayer And (LastHTModelType = HT.FixedConvection Or LastHTModelType = HT.FluxTempProfile)) _
-                 Or (CMB_HeatTransferModel.AFTListSelectedValue() = HT.FluxTempProfile And (LastHTModelType = HT.BoundaryLayer Or LastHTModelType = HT.FixedConvection)) Then
+                If (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.FixedConvection And (LastHTModelType = HT.BoundaryLayer Or LastHTModelType = HT.FluxTempProfile)) _
+                 Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.BoundaryLayer And (LastHTModelType = HT.FixedConvection Or LastHTModelType = HT.FluxTempProfile)) _
+                 Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.FluxTempProfile And (LastHTModelType = HT.BoundaryLayer Or LastHTModelType = HT.FixedConvection)) Then
 
                 Else
                     SetupHeatTransferGrid()
@@ -501,20 +500,20 @@ Partial Friend Class Pipe_Form
 
 
         'do work for certain editors
-        Dim MaterialIndex As Integer = CMB_Material.AFTListSelectedValue()
+        Dim MaterialIndex As Integer = CMB_Material.RENVEVIAListSelectedValue()
         Dim SizeIndex As Integer
         ' No selection gives -1. The TypeIndex > 0 tests below keep -1 out of the
         ' PipeSize(...).PipeType(...) lookups.
         If CMB_Size.SelectedItem Is Nothing Then
             SizeIndex = -1
         Else
-            SizeIndex = CMB_Size.AFTListSelectedValue()
+            SizeIndex = CMB_Size.RENVEVIAListSelectedValue()
         End If
         Dim TypeIndex As Integer
         If CMB_Type.SelectedItem Is Nothing Then
             TypeIndex = -1
         Else
-            TypeIndex = CMB_Type.AFTListSelectedValue()
+            TypeIndex = CMB_Type.RENVEVIAListSelectedValue()
         End If
 
         Dim PipeKExists As Boolean
@@ -581,7 +580,7 @@ Partial Friend Class Pipe_Form
                         Case 7
 
                             'determine geometry of resistance to determine geometry factor options
-                            If CMB_ResistanceGeometry.AFTListSelectedValue() = 1 Then
+                            If CMB_ResistanceGeometry.RENVEVIAListSelectedValue() = 1 Then
                                 .ComboList = IntConvSourceText(0)
 
                             ElseIf CMB_HeatTransferModel.Text = "Buried Pipe" Then

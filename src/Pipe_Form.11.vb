@@ -21,11 +21,10 @@ Partial Friend Class Pipe_Form
     Public WithEvents CMB_WavespeedUnits As SelteVel
     Public WithEvents CMB_ModulusElasticityUnits As SelteVel
     Public WithEvents CMB_WallThicknessUnits As SelteVel
-    Public WithEvents CMB_Geometry As AFTComboBox
+    Public WithEvents CMB_Geometry As RENVEVIAComboBox
     Public WithEvents CMB_FrictionUnits As SelteVel
-    Public WithEvents CMB_FrictionType As AFTComboBox
     Public WithEvents CMB_Length As SelteVel
-    Public WithEvents LST_Summary As AFTListBox
+    Public WithEvents LST_Summary As RENVEVIAListBox
     Public WithEvents CMB_RefPressureUnits As SelteVel
     Public WithEvents LBL_PlusDynamicLosses As System.Windows.Forms.Label
 #End Region
@@ -52,9 +51,9 @@ Partial Friend Class Pipe_Form
         Load_PressureAbsolute_Units(CMB_ModulusElasticityUnits)
         With CMB_FlowParameterType
             .BindStart()
-            .AFTListAdd(FlowParameterText(FPT_Length_Diameter, 0), FPT_Length_Diameter)
-            .AFTListAdd(FlowParameterText(FPT_K, 0), FPT_K)
-            .AFTListAdd(FlowParameterText(FPT_Loss_Per_100_Length, 0), FPT_Loss_Per_100_Length)
+            .RENVEVIAListAdd(FlowParameterText(FPT_Length_Diameter, 0), FPT_Length_Diameter)
+            .RENVEVIAListAdd(FlowParameterText(FPT_K, 0), FPT_K)
+            .RENVEVIAListAdd(FlowParameterText(FPT_Loss_Per_100_Length, 0), FPT_Loss_Per_100_Length)
             .BindEnd()
             ' The first entry, length over diameter, is the default.
             .SelectedIndex = 0
@@ -85,25 +84,25 @@ Partial Friend Class Pipe_Form
         With CMB_HeatTransferModel
 
             .BindStart()
-            .AFTListAdd("Adiabatic (Perfectly Insulated)", 0)
+            .RENVEVIAListAdd("Adiabatic (Perfectly Insulated)", 0)
 
-            .AFTListAdd("Isothermal", 1)
+            .RENVEVIAListAdd("Isothermal", 1)
 
             ' Stored values are model codes, not list positions, so the display order differs
             ' from the value order. A HeatXferAvailable of 2 lists every model, 1 adds only
             ' the flux and rate models, and any other value leaves only Adiabatic and
             ' Isothermal.
             If SystemData.HeatXferAvailable = 2 Then
-                .AFTListAdd("Convective Heat Transfer", 2)
-                .AFTListAdd("Conv. Heat Transfer and Heat Flux", 5)
-                .AFTListAdd("Conv. Heat Transfer with Heat Tracing", 6)
-                .AFTListAdd("Constant Heat Flux", 3)
-                .AFTListAdd("Constant Heat Rate", 4)
-                .AFTListAdd("Buried Pipe", 7)
+                .RENVEVIAListAdd("Convective Heat Transfer", 2)
+                .RENVEVIAListAdd("Conv. Heat Transfer and Heat Flux", 5)
+                .RENVEVIAListAdd("Conv. Heat Transfer with Heat Tracing", 6)
+                .RENVEVIAListAdd("Constant Heat Flux", 3)
+                .RENVEVIAListAdd("Constant Heat Rate", 4)
+                .RENVEVIAListAdd("Buried Pipe", 7)
             End If
             If SystemData.HeatXferAvailable = 1 Then
-                .AFTListAdd("Constant Heat Flux", 3)
-                .AFTListAdd("Constant Heat Rate", 4)
+                .RENVEVIAListAdd("Constant Heat Flux", 3)
+                .RENVEVIAListAdd("Constant Heat Rate", 4)
             End If
 
             .BindEnd()
@@ -124,12 +123,12 @@ Partial Friend Class Pipe_Form
             If ExternalOnly = True Then
                 For N = 0 To 3
                     strNumber = GetNumInsulationsText(N)
-                    .AFTListAdd(strNumber, N)
+                    .RENVEVIAListAdd(strNumber, N)
                 Next
             Else
                 For N = 0 To 9
                     strNumber = GetNumInsulationsText(N)
-                    .AFTListAdd(strNumber, N)
+                    .RENVEVIAListAdd(strNumber, N)
                 Next
             End If
 
@@ -141,9 +140,9 @@ Partial Friend Class Pipe_Form
         With Me.CMB_FillingDraining_InterfaceLocationType
             .BindStart()
             ' "Percent Full" is stored under InterfaceLocationType.Quality.
-            .AFTListAdd("Percent Full", InterfaceLocationType.Quality)
-            .AFTListAdd("Length", InterfaceLocationType.Length)
-            .AFTListAdd("Volume", InterfaceLocationType.Volume)
+            .RENVEVIAListAdd("Percent Full", InterfaceLocationType.Quality)
+            .RENVEVIAListAdd("Length", InterfaceLocationType.Length)
+            .RENVEVIAListAdd("Volume", InterfaceLocationType.Volume)
             .BindEnd()
         End With
     End Sub
@@ -181,7 +180,7 @@ Partial Friend Class Pipe_Form
         If EXE_Mode Then On Error Resume Next
 
         ' A material value of 0 or less adds no sizes, leaving the combo empty.
-        MaterialNum = CMB_Material.AFTListSelectedValue
+        MaterialNum = CMB_Material.RENVEVIAListSelectedValue
 
         CMB_Size.BindStart()
         If IsAutomatedSizingUsedAny() Then
@@ -191,10 +190,10 @@ Partial Friend Class Pipe_Form
                 With PipeSizeRange(PipeRangeNumber)
                     For I = 1 To .NumDiscreteSizes
                         addflag = False
-                        For J = 0 To Me.CMB_Size.AFTList.Count - 1
+                        For J = 0 To Me.CMB_Size.RENVEVIAList.Count - 1
                             ' The range can list the same size more than once with different
                             ' types, so each size name is added only once.
-                            If Me.CMB_Size.AFTList(J).Name = .DiscreteSizeList(I).MSize Then
+                            If Me.CMB_Size.RENVEVIAList(J).Name = .DiscreteSizeList(I).MSize Then
                                 addflag = True
                                 Exit For
                             End If
@@ -204,7 +203,7 @@ Partial Friend Class Pipe_Form
                             ' The value is the size's index in the material list, the same
                             ' numbering the non-optimized branch uses, so later lookups by
                             ' SizeIndex work in both modes.
-                            Me.CMB_Size.AFTListAdd(.DiscreteSizeList(I).MSize, PipeMaterialList(MaterialNum).GetSizeIndex(.DiscreteSizeList(I).MSize))
+                            Me.CMB_Size.RENVEVIAListAdd(.DiscreteSizeList(I).MSize, PipeMaterialList(MaterialNum).GetSizeIndex(.DiscreteSizeList(I).MSize))
                         End If
                     Next
                 End With
@@ -213,7 +212,7 @@ Partial Friend Class Pipe_Form
                 If MaterialNum > 0 Then
                     With PipeMaterialList(MaterialNum)
                         For SizeIndex = 1 To .NumSizes
-                            CMB_Size.AFTListAdd(.PipeSize(SizeIndex).Name, SizeIndex)
+                            CMB_Size.RENVEVIAListAdd(.PipeSize(SizeIndex).Name, SizeIndex)
                         Next SizeIndex
                     End With
                 End If
@@ -222,7 +221,7 @@ Partial Friend Class Pipe_Form
             If MaterialNum > 0 Then
                 With PipeMaterialList(MaterialNum)
                     For SizeIndex = 1 To .NumSizes
-                        CMB_Size.AFTListAdd(.PipeSize(SizeIndex).Name, SizeIndex)
+                        CMB_Size.RENVEVIAListAdd(.PipeSize(SizeIndex).Name, SizeIndex)
                     Next SizeIndex
                 End With
             End If
@@ -237,14 +236,14 @@ Partial Friend Class Pipe_Form
 
         If EXE_Mode Then On Error Resume Next
 
-        MaterialNum = CMB_Material.AFTListSelectedValue
+        MaterialNum = CMB_Material.RENVEVIAListSelectedValue
         ' With no size selected, the method exits before BindStart and leaves CMB_Type's
         ' existing items untouched.
         If Me.CMB_Size.SelectedItem Is Nothing Then
             SizeIndex = -1
             Exit Sub
         End If
-        SizeIndex = CMB_Size.AFTListSelectedValue
+        SizeIndex = CMB_Size.RENVEVIAListSelectedValue
         CMB_Type.BindStart()
         If IsAutomatedSizingUsedAny() Then
             ' Types are restricted to the range only when the optimize level is above NoSize,
@@ -257,7 +256,7 @@ Partial Friend Class Pipe_Form
                     For I = 1 To .NumDiscreteSizes
                         addflag = False
                         If (Me.CMB_Size.Text = .DiscreteSizeList(I).MSize) Then
-                            For J = 0 To Me.CMB_Size.AFTList.Count - 1
+                            For J = 0 To Me.CMB_Size.RENVEVIAList.Count - 1
                                 If (Me.CMB_Type.Text = .DiscreteSizeList(I).MType) Then
                                     addflag = True
                                     Exit For
@@ -267,7 +266,7 @@ Partial Friend Class Pipe_Form
                             If addflag = False Then
                                 'Code for a match of size name but not of type name in CMB_Size to
                                 'DiscreteSizeList.
-                                Me.CMB_Type.AFTListAdd(.DiscreteSizeList(I).MType, PipeMaterialList(MaterialNum).PipeSize(SizeIndex).GetTypeIndex(.DiscreteSizeList(I).MType))
+                                Me.CMB_Type.RENVEVIAListAdd(.DiscreteSizeList(I).MType, PipeMaterialList(MaterialNum).PipeSize(SizeIndex).GetTypeIndex(.DiscreteSizeList(I).MType))
                             End If
                         End If
                     Next
@@ -277,7 +276,7 @@ Partial Friend Class Pipe_Form
                 If MaterialNum > 0 And SizeIndex > 0 Then
                     With (PipeMaterialList(MaterialNum).PipeSize(SizeIndex))
                         For TypeIndex = 1 To .NumTypes
-                            CMB_Type.AFTListAdd(.PipeType(TypeIndex).Name, TypeIndex)
+                            CMB_Type.RENVEVIAListAdd(.PipeType(TypeIndex).Name, TypeIndex)
                         Next TypeIndex
                     End With
                 End If
@@ -286,7 +285,7 @@ Partial Friend Class Pipe_Form
             If MaterialNum > 0 And SizeIndex > 0 Then
                 With (PipeMaterialList(MaterialNum).PipeSize(SizeIndex))
                     For TypeIndex = 1 To .NumTypes
-                        CMB_Type.AFTListAdd(.PipeType(TypeIndex).Name, TypeIndex)
+                        CMB_Type.RENVEVIAListAdd(.PipeType(TypeIndex).Name, TypeIndex)
                     Next TypeIndex
                 End With
             End If
@@ -295,7 +294,7 @@ Partial Friend Class Pipe_Form
 
         ' Any path that leaves the list empty shows this warning, including when no material
         ' or size index above 0 is selected.
-        If Me.CMB_Type.AFTList.Count = 0 Then
+        If Me.CMB_Type.RENVEVIAList.Count = 0 Then
             Dim msg As String = "Could not find specified custom pipe material size and type in user data file."
             ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing, 0)
         End If
@@ -352,9 +351,9 @@ Partial Friend Class Pipe_Form
                         If LossCat <> LastCategory And addLossNum <> 800 Then
                             ' A blank row with value -1 separates categories, except before
                             ' the first one.
-                            If .AFTList.Count > 0 Then .AFTListAdd("", -1)
+                            If .RENVEVIAList.Count > 0 Then .RENVEVIAListAdd("", -1)
 
-                            .AFTListAdd(ToUpperAFT(ComponentData.AddLossMgr.GetAddLossCatText(LossCat, addLossNum)), -LossCat)
+                            .RENVEVIAListAdd(ToUpperAFT(ComponentData.AddLossMgr.GetAddLossCatText(LossCat, addLossNum)), -LossCat)
                             LastCategory = LossCat
                         End If
 
@@ -395,7 +394,7 @@ Partial Friend Class Pipe_Form
                                 TempStr = TempStr & vbTab & Format(OneLoss, "###0.00")
                             End If
 
-                            .AFTListAdd("    " & TempStr, ItemCount)
+                            .RENVEVIAListAdd("    " & TempStr, ItemCount)
 
                             ' The "plus dynamic losses" label is driven by any Darby 3K item,
                             ' whichever branch displayed it, to show that the total excludes
@@ -453,21 +452,21 @@ Partial Friend Class Pipe_Form
 
                                     ' Area-change rows carry value 0 because they do not refer
                                     ' to an AddLossItem entry.
-                                    .AFTListAdd("    " & TempStr, 0)
+                                    .RENVEVIAListAdd("    " & TempStr, 0)
 
                                 ' A gasket always starts with its own blank separator and
                                 ' header, whatever LastCategory holds.
                                 Case addlossCatEnum.addlossFlangeGasket
-                                    If .AFTList.Count > 0 Then
-                                        .AFTListAdd("", -1)
+                                    If .RENVEVIAList.Count > 0 Then
+                                        .RENVEVIAListAdd("", -1)
                                     End If
 
-                                    .AFTListAdd(ToUpperAFT(ComponentData.AddLossMgr.GetAddLossCatText(LossCat, addlossCatEnum.addlossFlangeGasket)))
+                                    .RENVEVIAListAdd(ToUpperAFT(ComponentData.AddLossMgr.GetAddLossCatText(LossCat, addlossCatEnum.addlossFlangeGasket)))
                                     TempStr = "Added K value" & vbTab & vbTab & vbTab & Format(BendAngle, "###0.00") 'bend angle variable holds K value
                                     ' The gasket K is added to the total once and is not
                                     ' multiplied by ElementFactor.
                                     TotalLossCoeff = TotalLossCoeff + BendAngle
-                                    .AFTListAdd("    " & TempStr, 0)
+                                    .RENVEVIAListAdd("    " & TempStr, 0)
 
                             End Select
                         End If
@@ -496,14 +495,14 @@ Partial Friend Class Pipe_Form
                     ' despite Option Compare Text.
                     If Not A.Contains(GlobalDeclarations.PipeObj(i).Name) Then
                         A.Add(GlobalDeclarations.PipeObj(i).Name, -1)
-                        .AFTListAdd(GlobalDeclarations.PipeObj(i).Name, -1)
+                        .RENVEVIAListAdd(GlobalDeclarations.PipeObj(i).Name, -1)
                     End If
                 Catch ex As Exception
                 End Try
             Next
             .BindEnd()
             ' Every entry has value -1, so selection must go by name.
-            .AFTListSetSelectedItem(FormPipeObj.Name, True)
+            .RENVEVIAListSetSelectedItem(FormPipeObj.Name, True)
         End With
     End Sub
 
@@ -535,12 +534,12 @@ Partial Friend Class Pipe_Form
             ' entries hold PipeObj indexes. Handlers must tell them apart by the item, not by
             ' the value alone.
             ParentIndex = ComponentData.ScenarioMgr.FindParentArrayIndex(2, GlobalDeclarations.PipeObj(CurrentPipeIndex).Number)
-            If ParentIndex > 0 Then .AFTListAdd("Parent Pipe Data", ParentIndex)
+            If ParentIndex > 0 Then .RENVEVIAListAdd("Parent Pipe Data", ParentIndex)
             For N = 1 To Count
                 ' Sorting the numbers drops their array positions, so each pipe index is
                 ' looked up again from its number.
                 OtherPipeIndex = PipeIndexFromTag(OtherNums(N))
-                .AFTListAdd(GlobalDeclarations.PipeObj(OtherPipeIndex).NumberAndName(False, 1, False), OtherPipeIndex)
+                .RENVEVIAListAdd(GlobalDeclarations.PipeObj(OtherPipeIndex).NumberAndName(False, 1, False), OtherPipeIndex)
             Next
             .BindEnd()
             ' No entry is preselected, so nothing is copied until the user picks a source.

@@ -72,7 +72,7 @@ Partial Friend Class Pipe_Form
 			If Not String.IsNullOrEmpty(TXT_InitialFlow.Text) Then
 				.InitialFlow = CDouble(TXT_InitialFlow.Text, False, False)
 				.InitialFlowUnits = CMB_InitialFlowUnits.Text.Trim
-				.InitialFlowType = CMB_FlowParameterType.AFTListSelectedValue
+				.InitialFlowType = CMB_FlowParameterType.RENVEVIAListSelectedValue
 			Else
 				.InitialFlow = 0
 				.InitialFlowUnits = "None"
@@ -626,10 +626,10 @@ Partial Friend Class Pipe_Form
 
             ' Friction types 4 and 3 need a positive value. Other types accept zero but reject
             ' negatives.
-            If TestSingle <= 0 And CMB_FrictionType.AFTListSelectedValue() = 4 Then
+            If TestSingle <= 0 And CMB_FrictionType.RENVEVIAListSelectedValue() = 4 Then
                 ErrMessage = "Negative or zero friction factor values are not accepted. Please enter a new friction factor that has a positive value."
                 TXT_Friction_Leave_Error(TestSingle, ErrMessage)
-            ElseIf TestSingle <= 0 And CMB_FrictionType.AFTListSelectedValue() = 3 Then
+            ElseIf TestSingle <= 0 And CMB_FrictionType.RENVEVIAListSelectedValue() = 3 Then
                 ErrMessage = "Negative or zero Hazen-Williams factors factor values are not accepted. Please enter a new Hazen-Williams factor that has a positive value."
                 TXT_Friction_Leave_Error(TestSingle, ErrMessage)
             ElseIf TestSingle < 0 Then
@@ -675,7 +675,7 @@ Partial Friend Class Pipe_Form
 
             ' Special condition with previous entry of total K (user-entered K value)
             If LST_Summary.Items.Count = 2 Then
-                If LST_Summary.AFTList(1).Name.Contains("Added K value") Then
+                If LST_Summary.RENVEVIAList(1).Name.Contains("Added K value") Then
                     LST_Summary.BindStart()
                     LST_Summary.BindEnd()
 

@@ -12,11 +12,11 @@ Partial Friend Class Pipe_Form
 	'-- Index of the selected pipe
 
 	Public WithEvents FRM_Size As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_FrictionDatabase As CodeBase.AFTComboBox
+	Public WithEvents CMB_FrictionDatabase As CodeBase.RENVEVIAComboBox
 	Public WithEvents OPT_FrictionDatabase_Unspecified As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_FrictionDatabase_Database As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_InsulationDataName As CodeBase.AFTComboBox
-	Public WithEvents CMB_InsulationDataSource As CodeBase.AFTComboBox
+	Public WithEvents CMB_InsulationDataName As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_InsulationDataSource As CodeBase.RENVEVIAComboBox
 	Public WithEvents LBL_InsulationDataName As System.Windows.Forms.Label
 
 	Private Sub LoadPipeRangeMaterials()
@@ -57,7 +57,7 @@ Partial Friend Class Pipe_Form
 		FrictionValue = TXT_Friction.Text
 		FrictionValueUnits = CMB_FrictionUnits.Text
 
-		GeometryDisplay = CMB_Geometry.AFTListSelectedValue
+		GeometryDisplay = CMB_Geometry.RENVEVIAListSelectedValue
 		InnerDiameter = TXT_InnerDiameter.Text.Trim
 		InnerDiameterUnits = CMB_InnerDiameterUnits.Text.Trim
 		NonCylinder1 = TXT_NonCylinder1.Text.Trim
@@ -91,7 +91,7 @@ Partial Friend Class Pipe_Form
 			' Geometry and diameters are restored only if "(User Specified)" survived the reload.
 			' Geometry is restored by its list value, not by its position.
 			If MaterialName = CMB_Material.Text And MaterialName = "(User Specified)" Then
-				CMB_Geometry.SelectedIndex = CMB_Geometry.AFTListGetIndex(GeometryDisplay)
+				CMB_Geometry.SelectedIndex = CMB_Geometry.RENVEVIAListGetIndex(GeometryDisplay)
 				TXT_InnerDiameter.Text = InnerDiameter
 				bRet = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, InnerDiameterUnits, False, False, False)
 				TXT_NonCylinder1.Text = NonCylinder1
@@ -114,7 +114,7 @@ Partial Friend Class Pipe_Form
 			CMB_Material.BindEnd()
 
 			With PipeSizeRange(PipeRangeIndex)
-				CMB_Material.AFTListAdd(.Material, GetMatNameIndex(.Material))
+				CMB_Material.RENVEVIAListAdd(.Material, GetMatNameIndex(.Material))
 				SizeIndex = Find_ComboBox_ListIndex(CMB_Material, MaterialName, False, False)
 				IsMCU = False
 				If SizeIndex >= 0 Then
@@ -377,9 +377,9 @@ Partial Friend Class Pipe_Form
 		Dim TypeIndex As Integer
 		Dim i As Integer
 
-		MatIndex = CMB_Material.AFTListSelectedValue
-		If CMB_Size.SelectedItem Is Nothing Then SizeIndex = -1 Else SizeIndex = CMB_Size.AFTListSelectedValue
-		If CMB_Type.SelectedItem Is Nothing Then TypeIndex = -1 Else TypeIndex = CMB_Type.AFTListSelectedValue
+		MatIndex = CMB_Material.RENVEVIAListSelectedValue
+		If CMB_Size.SelectedItem Is Nothing Then SizeIndex = -1 Else SizeIndex = CMB_Size.RENVEVIAListSelectedValue
+		If CMB_Type.SelectedItem Is Nothing Then TypeIndex = -1 Else TypeIndex = CMB_Type.RENVEVIAListSelectedValue
 
 		' Nothing is loaded unless material, size and type all have positive list values.
 		If MatIndex <= 0 Or SizeIndex <= 0 Or TypeIndex <= 0 Then Exit Sub
@@ -388,7 +388,7 @@ Partial Friend Class Pipe_Form
 			CMB_FrictionDatabase.BindStart()
 			' Friction data sets are numbered from 1.
 			For i = 1 To .NumFrictionDataSets(-1, -1)
-				CMB_FrictionDatabase.AFTListAdd(.FrictionDescription(i), i)
+				CMB_FrictionDatabase.RENVEVIAListAdd(.FrictionDescription(i), i)
 			Next i
 			CMB_FrictionDatabase.BindEnd()
 
@@ -396,8 +396,8 @@ Partial Friend Class Pipe_Form
 			' If the default data set is not in the list, the first entry is used. An empty list
 			' is left with no selection.
 			If bRet = False Then
-				If CMB_FrictionDatabase.AFTList.Count > 0 Then
-					CMB_FrictionDatabase.SelectedItem = CMB_FrictionDatabase.AFTList(0)
+				If CMB_FrictionDatabase.RENVEVIAList.Count > 0 Then
+					CMB_FrictionDatabase.SelectedItem = CMB_FrictionDatabase.RENVEVIAList(0)
 				End If
 			End If
 		End With
@@ -441,20 +441,20 @@ Partial Friend Class Pipe_Form
 
     Friend Sub SetupInsulationDataNames()
         Dim CurrentIndex As Integer = -1
-        Dim MatIndex As Integer = CMB_Material.AFTListSelectedValue()
+        Dim MatIndex As Integer = CMB_Material.RENVEVIAListSelectedValue()
         Dim SizeIndex As Integer
 
         If (CMB_Size.SelectedItem Is Nothing) Then
             SizeIndex = -1
         Else
-            SizeIndex = CMB_Size.AFTListSelectedValue()
+            SizeIndex = CMB_Size.RENVEVIAListSelectedValue()
         End If
         Dim TypeIndex As Integer
 
         If (CMB_Type.SelectedItem Is Nothing) Then
             TypeIndex = -1
         Else
-            TypeIndex = CMB_Type.AFTListSelectedValue()
+            TypeIndex = CMB_Type.RENVEVIAListSelectedValue()
         End If
         ' The description arrays are filled from index 1, and slot 0 is left unused.
         Dim descs = New String(1) {}
@@ -499,11 +499,11 @@ Partial Friend Class Pipe_Form
 
                         'then send into box
                         For i As Integer = 1 To i2
-                            .AFTListAdd(descs(i), -1)
+                            .RENVEVIAListAdd(descs(i), -1)
                         Next
                     Else
                         ' An empty entry keeps AFTList(0) valid for the default selection below.
-                        .AFTListAdd("", -1)
+                        .RENVEVIAListAdd("", -1)
                     End If
 
                     CMB_InsulationDataName.Enabled() = True
@@ -529,17 +529,17 @@ Partial Friend Class Pipe_Form
 
                         'then send into box
                         For i As Integer = 1 To i2
-                            .AFTListAdd(descs(i), -1)
+                            .RENVEVIAListAdd(descs(i), -1)
                         Next
                     Else
-                        .AFTListAdd("", -1)
+                        .RENVEVIAListAdd("", -1)
                     End If
 
                     CMB_InsulationDataName.Enabled() = True
                     LBL_InsulationDataName.Enabled() = True
 
                 Case InsulationDataSource.Unspecified
-                    .AFTListAdd("", -1)
+                    .RENVEVIAListAdd("", -1)
                     CMB_InsulationDataName.Enabled() = False
                     LBL_InsulationDataName.Enabled() = False
             End Select
@@ -547,11 +547,11 @@ Partial Friend Class Pipe_Form
             .BindEnd()
             'set value last set or the default
             If (CurrentIndex <> -1) Then
-                .SelectedItem = .AFTList(CurrentIndex)
+                .SelectedItem = .RENVEVIAList(CurrentIndex)
             ElseIf (CurrentIndexName <> -1 And KSourceIndex(CMB_InsulationDataSource.Text) <> InsulationDataSource.Unspecified) Then
-                .SelectedItem = .AFTList(CurrentIndexName)
+                .SelectedItem = .RENVEVIAList(CurrentIndexName)
             Else
-                .SelectedItem = .AFTList(0) 'default to first entry
+                .SelectedItem = .RENVEVIAList(0) 'default to first entry
             End If
 
         End With

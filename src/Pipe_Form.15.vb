@@ -19,9 +19,9 @@ Partial Friend Class Pipe_Form
     Friend Sub SetupInsulationDataSources()
         'if there are no insulations for the size/schedule defined, or if there are none in the database at all,
         'then we remove the options to get them from the library
-        Dim MaterialIndex As Integer = CMB_Material.AFTListSelectedValue
-        Dim sizeindex As Integer = If(CMB_Size.SelectedItem Is Nothing, -1, CMB_Size.AFTListSelectedValue)
-        Dim TypeIndex As Integer = If(CMB_Type.SelectedItem Is Nothing, -1, CMB_Type.AFTListSelectedValue)
+        Dim MaterialIndex As Integer = CMB_Material.RENVEVIAListSelectedValue
+        Dim sizeindex As Integer = If(CMB_Size.SelectedItem Is Nothing, -1, CMB_Size.RENVEVIAListSelectedValue)
+        Dim TypeIndex As Integer = If(CMB_Type.SelectedItem Is Nothing, -1, CMB_Type.RENVEVIAListSelectedValue)
         Dim InsulationsDefined As Boolean
         ' TypeIndex is -1 when no type is chosen, and the size and type lookup is only done for a
         ' positive index.
@@ -45,49 +45,49 @@ Partial Friend Class Pipe_Form
         With CMB_InsulationDataSource
             ' The previous choice is restored by its position in the rebuilt list, not by its
             ' value, so the order of the AFTListAdd calls in every branch below matters.
-            Dim selectindex As Integer = If(.SelectedItem Is Nothing, -1, .AFTListGetIndex(.AFTListSelectedValue))
+            Dim selectindex As Integer = If(.SelectedItem Is Nothing, -1, .RENVEVIAListGetIndex(.RENVEVIAListSelectedValue))
             .BindStart()
             ' User Entered is always offered and always last. When nothing was chosen before, the
             ' library is preferred over the custom library, and User Entered is picked only when
             ' neither has data.
             If (InsulationsDefined = True And InsulationsCustom = True) Then
-                .AFTListAdd(LT9998(1), eInsulationDataSource.From_Library)
-                .AFTListAdd(LT9998(2), eInsulationDataSource.From_Custom_Library)
-                .AFTListAdd(LT9998(0), eInsulationDataSource.User_Entered)
+                .RENVEVIAListAdd(LT9998(1), eInsulationDataSource.From_Library)
+                .RENVEVIAListAdd(LT9998(2), eInsulationDataSource.From_Custom_Library)
+                .RENVEVIAListAdd(LT9998(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
                 If selectindex <> -1 Then
-                    .SelectedItem = .AFTList(selectindex)
+                    .SelectedItem = .RENVEVIAList(selectindex)
                 Else
-                    .AFTListSetSelectedItem(eInsulationDataSource.From_Library, True)
+                    .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Library, True)
                 End If
             ElseIf (InsulationsDefined = True) Then
-                .AFTListAdd(LT9998(1), eInsulationDataSource.From_Library)
-                .AFTListAdd(LT9998(0), eInsulationDataSource.User_Entered)
+                .RENVEVIAListAdd(LT9998(1), eInsulationDataSource.From_Library)
+                .RENVEVIAListAdd(LT9998(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
                 If selectindex <> -1 Then
-                    .SelectedItem = .AFTList(selectindex)
+                    .SelectedItem = .RENVEVIAList(selectindex)
                 Else
-                    .AFTListSetSelectedItem(eInsulationDataSource.From_Library, True)
+                    .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Library, True)
                 End If
             ElseIf (InsulationsCustom = True) Then
-                .AFTListAdd(LT9998(2), eInsulationDataSource.From_Custom_Library)
-                .AFTListAdd(LT9998(0), eInsulationDataSource.User_Entered)
+                .RENVEVIAListAdd(LT9998(2), eInsulationDataSource.From_Custom_Library)
+                .RENVEVIAListAdd(LT9998(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
                 If selectindex <> -1 Then
-                    .SelectedItem = .AFTList(selectindex)
+                    .SelectedItem = .RENVEVIAList(selectindex)
                 Else
-                    .AFTListSetSelectedItem(eInsulationDataSource.From_Custom_Library, True)
+                    .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Custom_Library, True)
                 End If
             Else
-                .AFTListAdd(LT9998(0), eInsulationDataSource.User_Entered)
+                .RENVEVIAListAdd(LT9998(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
                 If selectindex <> -1 Then
-                    .SelectedItem = .AFTList(selectindex)
+                    .SelectedItem = .RENVEVIAList(selectindex)
                 Else
-                    .AFTListSetSelectedItem(eInsulationDataSource.User_Entered, True)
+                    .RENVEVIAListSetSelectedItem(eInsulationDataSource.User_Entered, True)
                 End If
             End If
         End With
@@ -101,9 +101,9 @@ Partial Friend Class Pipe_Form
         Dim i As Integer
         Dim LineSize As Integer
         Dim BackColor As System.Drawing.Color = System.Drawing.Color.Black
-        Dim MaterialIndex As Integer = CMB_Material.AFTListSelectedValue
-        Dim sizeIndex As Integer = If(CMB_Size.SelectedItem Is Nothing, -1, CMB_Size.AFTListSelectedValue)
-        Dim TypeIndex As Integer = If(CMB_Type.SelectedItem Is Nothing, -1, CMB_Type.AFTListSelectedValue)
+        Dim MaterialIndex As Integer = CMB_Material.RENVEVIAListSelectedValue
+        Dim sizeIndex As Integer = If(CMB_Size.SelectedItem Is Nothing, -1, CMB_Size.RENVEVIAListSelectedValue)
+        Dim TypeIndex As Integer = If(CMB_Type.SelectedItem Is Nothing, -1, CMB_Type.RENVEVIAListSelectedValue)
 
         With GRD_HeatTransfer
             .InitDradaVan(Me.Name, True)
@@ -156,12 +156,12 @@ Partial Friend Class Pipe_Form
             .TextMatrix(2, 6) = GetInternalConvectionModelText(pipeIntConvectionEnum.pipeIntConvectionGnielinski)
 
             'set texts for External Flows
-            If CMB_ResistanceGeometry.AFTListSelectedValue = ePipeResistances.BuriedAndExposed Then
+            If CMB_ResistanceGeometry.RENVEVIAListSelectedValue = ePipeResistances.BuriedAndExposed Then
                 .TextMatrix(7, LineSize) = "External"
                 .TextMatrix(7, 2) = IntConvSourceText(eConvectionDataSource.User_Entered)
                 .TextMatrix(7, 3) = ""
             Else  'buried only
-                If CMB_HeatTransferModel.AFTListSelectedValue = eHeatTransferModel.Algebraic Then
+                If CMB_HeatTransferModel.RENVEVIAListSelectedValue = eHeatTransferModel.Algebraic Then
                     .TextMatrix(7, LineSize) = "Soil"
                     .TextMatrix(7, 2) = "User Specified"
                     .TextMatrix(7, 6) = ""
@@ -299,7 +299,7 @@ Partial Friend Class Pipe_Form
         Dim index As Integer
         With CMB_Geometry
             If Not .SelectedIndex < 0 Then
-                index = CMB_Geometry.AFTListSelectedValue
+                index = CMB_Geometry.RENVEVIAListSelectedValue
             Else
                 index = 0
             End If
@@ -424,29 +424,29 @@ Partial Friend Class Pipe_Form
             .BindStart()
             ' The list depends on the shape: round shapes are buried only, ducts are buried and
             ' exposed, and oval coils get both unless the model is algebraic.
-            Select Case CMB_Geometry.AFTListSelectedValue
+            Select Case CMB_Geometry.RENVEVIAListSelectedValue
                 Case ePipeGeometry.Circular, ePipeGeometry.Semicircular, ePipeGeometry.Annular
-                    .AFTListAdd(GetResistanceText(ePipeResistances.BuriedOnly), ePipeResistances.BuriedOnly)
+                    .RENVEVIAListAdd(GetResistanceText(ePipeResistances.BuriedOnly), ePipeResistances.BuriedOnly)
                     .BindEnd()
-                    .AFTListSetSelectedItem(ePipeResistances.BuriedOnly, True)
+                    .RENVEVIAListSetSelectedItem(ePipeResistances.BuriedOnly, True)
                 Case ePipeGeometry.Duct
-                    .AFTListAdd(GetResistanceText(ePipeResistances.BuriedAndExposed), ePipeResistances.BuriedAndExposed)
+                    .RENVEVIAListAdd(GetResistanceText(ePipeResistances.BuriedAndExposed), ePipeResistances.BuriedAndExposed)
                     .BindEnd()
-                    .AFTListSetSelectedItem(ePipeResistances.BuriedAndExposed, True)
+                    .RENVEVIAListSetSelectedItem(ePipeResistances.BuriedAndExposed, True)
                 Case ePipeGeometry.OvalCoil
-                    If CMB_HeatTransferModel.AFTListSelectedValue = eHeatTransferModel.Algebraic Then
-                        .AFTListAdd(GetResistanceText(ePipeResistances.BuriedOnly), ePipeResistances.BuriedOnly) '=0
+                    If CMB_HeatTransferModel.RENVEVIAListSelectedValue = eHeatTransferModel.Algebraic Then
+                        .RENVEVIAListAdd(GetResistanceText(ePipeResistances.BuriedOnly), ePipeResistances.BuriedOnly) '=0
                     Else
                         ' Adds every value from BuriedOnly through BuriedAndExposed, so a value
                         ' placed between them in the enum would also be listed.
                         For I = ePipeResistances.BuriedOnly To ePipeResistances.BuriedAndExposed
-                            .AFTListAdd(GetResistanceText(I), I)
+                            .RENVEVIAListAdd(GetResistanceText(I), I)
                         Next I
                     End If
                     .BindEnd()
                     ' BuriedOnly is selected for oval coils in both branches, since it is always
                     ' in the list.
-                    .AFTListSetSelectedItem(ePipeResistances.BuriedOnly, True)
+                    .RENVEVIAListSetSelectedItem(ePipeResistances.BuriedOnly, True)
             End Select
         End With
     End Sub
@@ -457,9 +457,9 @@ Partial Friend Class Pipe_Form
     Private Function CellEditable(ByRef Row As Integer,
                                   ByRef Col As Integer) As Boolean
 
-        Dim MaterialIndex As Integer = CMB_Material.AFTListSelectedValue
-        Dim sizeIndex As Integer = If(CMB_Size.SelectedItem Is Nothing, -1, CMB_Size.AFTListSelectedValue)
-        Dim TypeIndex As Integer = If(CMB_Type.SelectedItem Is Nothing, -1, CMB_Type.AFTListSelectedValue)
+        Dim MaterialIndex As Integer = CMB_Material.RENVEVIAListSelectedValue
+        Dim sizeIndex As Integer = If(CMB_Size.SelectedItem Is Nothing, -1, CMB_Size.RENVEVIAListSelectedValue)
+        Dim TypeIndex As Integer = If(CMB_Type.SelectedItem Is Nothing, -1, CMB_Type.RENVEVIAListSelectedValue)
         Dim AppliesToRows As Integer
         Dim index As Integer
         With GRD_HeatTransfer
@@ -532,7 +532,7 @@ Partial Friend Class Pipe_Form
                             Return True
                         End If
                         If AppliesToRows = eGridHeatTransferRow.ExternalInsulation Then
-                            If CMB_HeatTransferModel.AFTListSelectedValue = eHeatTransferModel.Algebraic Then
+                            If CMB_HeatTransferModel.RENVEVIAListSelectedValue = eHeatTransferModel.Algebraic Then
                                 Return False
                             Else
                                 Return True
@@ -548,7 +548,7 @@ Partial Friend Class Pipe_Form
                             Return False
                         End If
                         If AppliesToRows = eGridHeatTransferRow.ExternalInsulation Then
-                            If CMB_HeatTransferModel.AFTListSelectedValue = eHeatTransferModel.Algebraic Then
+                            If CMB_HeatTransferModel.RENVEVIAListSelectedValue = eHeatTransferModel.Algebraic Then
                                 Return True
                             Else
                                 Return False
@@ -576,7 +576,7 @@ Partial Friend Class Pipe_Form
                             Return True
                         End If
                         If AppliesToRows = eGridHeatTransferRow.ExternalInsulation Then
-                            If CMB_HeatTransferModel.AFTListSelectedValue = eHeatTransferModel.Algebraic Then
+                            If CMB_HeatTransferModel.RENVEVIAListSelectedValue = eHeatTransferModel.Algebraic Then
                                 Return False
                             Else
                                 Return True

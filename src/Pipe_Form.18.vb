@@ -69,7 +69,7 @@ Partial Friend Class Pipe_Form
                 End If
             End If
 
-            CMB_Geometry.AFTListSetSelectedItem(Obj.Geometry, True)
+            CMB_Geometry.RENVEVIAListSetSelectedItem(Obj.Geometry, True)
 
             ' Size and type are only matched once the material was found. If the material was not
             ' found, the size and type flags stay True and only the material message is built.
@@ -135,7 +135,7 @@ Partial Friend Class Pipe_Form
                             Dim IDComponentUnits As String = GetCustomDisplayUnit(10, Obj.IDUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             If Not FieldsMatch = True Then
-                                CMB_InnerDiameterUnits.AFTListAdd(IDComponentUnits, Obj.IDUnits)
+                                CMB_InnerDiameterUnits.RENVEVIAListAdd(IDComponentUnits, Obj.IDUnits)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             End If
                             TXT_InnerDiameter.Text = CommonStrings.ToSTR(Obj.ID)
@@ -153,7 +153,7 @@ Partial Friend Class Pipe_Form
                             Dim WTComponentUnits As String = GetCustomDisplayUnit(10, Obj.WallThicknessUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_WallThicknessUnits, Obj.WallThicknessUnits)
                             If Not FieldsMatch = True Then
-                                CMB_WallThicknessUnits.AFTListAdd(WTComponentUnits, Obj.WallThicknessUnits)
+                                CMB_WallThicknessUnits.RENVEVIAListAdd(WTComponentUnits, Obj.WallThicknessUnits)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_WallThicknessUnits, Obj.WallThicknessUnits)
                             End If
                             ' A wall thickness of zero or below leaves the box empty rather than
@@ -171,7 +171,7 @@ Partial Friend Class Pipe_Form
                             Dim MEComponentUnits As String = GetCustomDisplayUnit(12, Obj.ModulusElasticityUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_ModulusElasticityUnits, Obj.ModulusElasticityUnits)
                             If Not FieldsMatch = True Then
-                                CMB_ModulusElasticityUnits.AFTListAdd(MEComponentUnits, Obj.ModulusElasticityUnits)
+                                CMB_ModulusElasticityUnits.RENVEVIAListAdd(MEComponentUnits, Obj.ModulusElasticityUnits)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_ModulusElasticityUnits, Obj.ModulusElasticityUnits)
                             End If
                             ' Only a positive modulus is shown, so zero or a negative value leaves
@@ -194,7 +194,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.NonCylinderDimension1Units)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder1Units.AFTListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
+                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             End If
                         End If
@@ -205,7 +205,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.NonCylinderDimension2Units)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, Obj.NonCylinderDimension2Units)
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder2Units.AFTListAdd(ComponentUnits, Obj.NonCylinderDimension2Units)
+                                CMB_NonCylinder2Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension2Units)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, Obj.NonCylinderDimension2Units)
                             End If
                         End If
@@ -219,7 +219,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.IDUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             If Not FieldsMatch = True Then
-                                CMB_InnerDiameterUnits.AFTListAdd(ComponentUnits, Obj.IDUnits)
+                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             End If
                         End If
@@ -232,7 +232,7 @@ Partial Friend Class Pipe_Form
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
 
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder1Units.AFTListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
+                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             End If
                         End If
@@ -244,7 +244,7 @@ Partial Friend Class Pipe_Form
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, Obj.NonCylinderDimension2Units)
 
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder2Units.AFTListAdd(ComponentUnits, Obj.NonCylinderDimension2Units)
+                                CMB_NonCylinder2Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension2Units)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, Obj.NonCylinderDimension2Units)
                             End If
                         End If
@@ -255,7 +255,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.IDUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             If Not FieldsMatch = True Then
-                                CMB_InnerDiameterUnits.AFTListAdd(ComponentUnits, Obj.IDUnits)
+                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits)
                                 ' Unlike cases 1 and 4, case 2 calls UpdateHydraulicDiameter a
                                 ' second time once the missing unit has been added to the combo.
                                 UpdateHydraulicDiameter()
@@ -270,7 +270,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.IDUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             If Not FieldsMatch = True Then
-                                CMB_InnerDiameterUnits.AFTListAdd(ComponentUnits, Obj.IDUnits)
+                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             End If
                         End If
@@ -281,7 +281,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.NonCylinderDimension1Units)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder1Units.AFTListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
+                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             End If
                         End If
@@ -292,7 +292,7 @@ Partial Friend Class Pipe_Form
 
         ' Read after any reset to "(User Specified)" above, so the friction logic sees the
         ' material that ended up selected.
-        Dim MatlDBCode As Integer = CMB_Material.AFTListSelectedValue
+        Dim MatlDBCode As Integer = CMB_Material.RENVEVIAListSelectedValue
         Dim SizeDBCode As Integer
         Dim TypeDBCode As Integer
 
@@ -300,12 +300,12 @@ Partial Friend Class Pipe_Form
         If CMB_Size.SelectedItem Is Nothing Then
             SizeDBCode = -1
         Else
-            SizeDBCode = CMB_Size.AFTListSelectedValue
+            SizeDBCode = CMB_Size.RENVEVIAListSelectedValue
         End If
         If CMB_Type.SelectedItem Is Nothing Then
             TypeDBCode = -1
         Else
-            TypeDBCode = CMB_Type.AFTListSelectedValue
+            TypeDBCode = CMB_Type.RENVEVIAListSelectedValue
         End If
         ClearOptions(FRM_FrictionDatabase)
 
@@ -377,7 +377,7 @@ Partial Friend Class Pipe_Form
         ' fields. When it is True, TXT_Friction keeps the empty text set at the start of this
         ' method.
         If LoadFriction = False Then
-            CMB_FrictionType.SelectedIndex = CMB_FrictionType.AFTListGetIndex(Obj.RoughnessType)
+            CMB_FrictionType.SelectedIndex = CMB_FrictionType.RENVEVIAListGetIndex(Obj.RoughnessType)
             TXT_Friction.Text = ""
             Select Case Obj.RoughnessType
                 Case 0 'DS· DWsq/L

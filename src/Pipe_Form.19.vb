@@ -12,49 +12,14 @@ Imports System.Linq
 Partial Friend Class Pipe_Form
     Inherits System.Windows.Forms.Form
 
-    Friend FormPipeObj As Pipe_Cls
-    Private LastHTModelType As Integer
-    Private FillingPipe As Bitmap
-    Private FillingEndCap As Bitmap
-    Private FillingInterface As Bitmap
-    Private FillingFluid As Bitmap
-    Private FillingUpstreamJct As Bitmap
-    Private FillingDownstreamJct As Bitmap
-
-    Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InnerDiameterUnits As CodeBase.SelteVel
-    Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
     Public WithEvents CMB_FrictionType As CodeBase.RENVEVIAComboBox
-    Public WithEvents TXT_Length As System.Windows.Forms.TextBox
     Public WithEvents CMB_HeatTransferModel As CodeBase.RENVEVIAComboBox
-    Public WithEvents TXT_TAmb As System.Windows.Forms.TextBox
     Public WithEvents CMB_ResistanceGeometry As CodeBase.RENVEVIAComboBox
-    Public WithEvents GRD_Fluid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents CMB_NumIntermediateElevations As CodeBase.RENVEVIAComboBox
-    Public WithEvents GRD_PipeElev As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents GRD_Equivalent_Lengths As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TXT_EquivLength_TotalAdj As System.Windows.Forms.TextBox
     Public WithEvents TXT_EquivLength_User As System.Windows.Forms.TextBox
-    Public WithEvents GRD_HeatTransfer As CodeBase.DradaVan
-    Public WithEvents TXT_FluidVelocity_PipeDepth As System.Windows.Forms.TextBox
-    Friend WithEvents CMB_TracingPower As CodeBase.SelteVel
-    Friend WithEvents LBL_TracingTurnsPer As System.Windows.Forms.Label
-    Friend WithEvents CMB_TracingFluxTurns As CodeBase.SelteVel
-    Public WithEvents TXT_TracingPower As System.Windows.Forms.TextBox
-    Public WithEvents TXT_TracingFluxTurns As System.Windows.Forms.TextBox
-    Friend WithEvents LBL_TracingPower As System.Windows.Forms.Label
-    Friend WithEvents LBL_TracingFluxTurns As System.Windows.Forms.Label
-    Friend WithEvents OPT_TracingPowerTurns As System.Windows.Forms.RadioButton
-    Friend WithEvents OPT_TracingFlux As System.Windows.Forms.RadioButton
-    Friend WithEvents CMB_EquivLengthUnits As CodeBase.SelteVel
     Public WithEvents TXT_EquivLength_Total As System.Windows.Forms.TextBox
-    Friend WithEvents OPT_FillingDraining_Interface As System.Windows.Forms.RadioButton
-    Friend WithEvents OPT_FillingDraining_LiquidFull As System.Windows.Forms.RadioButton
-    Friend WithEvents PIC_FillingPipe As System.Windows.Forms.PictureBox
-    Friend WithEvents OPT_FillingDraining_GasLiquidInterface As System.Windows.Forms.RadioButton
-    Friend WithEvents OPT_FillingDraining_LiquidGasInterface As System.Windows.Forms.RadioButton
-    Friend WithEvents LBL_DownstreamJctNumber As System.Windows.Forms.Label
-    Friend WithEvents LBL_UpstreamJctNumber As System.Windows.Forms.Label
 
     ''' <summary>
     ''' Recomputes every fitting row's loss coefficient, equivalent length and adjusted length

@@ -7,8 +7,6 @@ Partial Friend Class Pipe_Form
     Public WithEvents CMB_FillingDraining_InitialGasTemperature_UserSpecifiedUnits As CodeBase.SelteVel
     Public WithEvents BTN_IgnoreVarianceHelp As System.Windows.Forms.Button
 
-    Private Property tt As ToolTip
-
     ''' <summary>
     ''' Header row plus seven fitting rows, each colored by fitting family, then the grid is sized
     ''' to its content.

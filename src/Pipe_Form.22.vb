@@ -240,13 +240,13 @@ Handles TXT_C1.TextChanged, TXT_C1.ReadOnlyChanged, OPT_Wavespeed_User.CheckedCh
 				' Draws the normal cell first so the icon is painted on top of it rather than
 				' under it.
 				E.DrawCell()
-				E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, imagebounds)
+				E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, imagebounds)
 				Return
 			End If
 
 			If (E.Col = 1) And CommonNumbers.CSingle(info, False, False) < 0.0 Then
 				E.DrawCell()
-				E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, imagebounds)
+				E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, imagebounds)
 			End If
 
 		End If 'special row check on grid

@@ -211,7 +211,7 @@ Partial Class Pipe_Form
 		Me.OPT_RefPressure_Head = New System.Windows.Forms.RadioButton()
 		Me.CMB_RefPressureUnits = New CodeBase.SelteVel()
 		Me.TXT_RefPressure = New System.Windows.Forms.TextBox()
-		Me.FRM_TemperatureOverride = New CodeBase.RENVEVIACheckedGroupBox()
+		Me.FRM_TemperatureOverride = New CodeBase.AFTCheckedGroupBox()
 		Me.BTN_TemperatureOverrideHelp = New System.Windows.Forms.Button()
 		Me.CMB_TemperatureOverrideUnits = New CodeBase.SelteVel()
 		Me.TXT_TemperatureOverrideValue = New System.Windows.Forms.TextBox()
@@ -222,7 +222,7 @@ Partial Class Pipe_Form
 		Me.LBL_PartiallyFull = New System.Windows.Forms.Label()
 		Me.CHK_UsePipeElev = New System.Windows.Forms.CheckBox()
 		Me.FRM_PipeElev = New System.Windows.Forms.GroupBox()
-		Me.BTN_EditElevGrid = New CodeBase.RENVEVIAButtonSplit()
+		Me.BTN_EditElevGrid = New CodeBase.AFTButtonSplit()
 		Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
 		Me.mPaste = New System.Windows.Forms.ToolStripMenuItem()
 		Me.mClear = New System.Windows.Forms.ToolStripMenuItem()
@@ -300,7 +300,7 @@ Partial Class Pipe_Form
 		Me.CHK_ZeroInitialCost = New System.Windows.Forms.CheckBox()
 		Me.BTN_ZeroCostInfo = New System.Windows.Forms.Button()
 		Me.FRM_Cost = New System.Windows.Forms.Panel()
-		Me.PNL_SizeLineGraphic = New CodeBase.RENVEVIAPanel()
+		Me.PNL_SizeLineGraphic = New CodeBase.AFTPanel()
 		Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton()
 		Me.OPT_IncludeCost_ReportOnly = New System.Windows.Forms.RadioButton()
 		Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton()
@@ -489,7 +489,7 @@ Partial Class Pipe_Form
 		Me.BTN_SetColors.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_SetColors.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_SetColors.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_SetColors.Image = My.Resources.Resources.renvevia16_Color_Mode_Spot_Color
+		Me.BTN_SetColors.Image = My.Resources.Resources.aft16_Color_Mode_Spot_Color
 		Me.BTN_SetColors.Location = New System.Drawing.Point(161, 15)
 		Me.BTN_SetColors.Name = "BTN_SetColors"
 		Me.BTN_SetColors.RightToLeft = System.Windows.Forms.RightToLeft.No

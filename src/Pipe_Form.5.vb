@@ -58,14 +58,14 @@ Partial Friend Class Pipe_Form
 		Dim sNoEntry As String
 		'if the buried pipe model is selected and the outer radius of the
 		'insulation is greater than the pipe depth, set the pipe depth to that value
-		If CMB_HeatTransferModel.AFTListSelectedValue = HeatTransferModelEnum.heatTransferBuriedPipe Then
+		If CMB_HeatTransferModel.RENVEVIAListSelectedValue = HeatTransferModelEnum.heatTransferBuriedPipe Then
 			' Keep a copy of the form object as it is after TransferPipeData, so it can be
 			' restored if the depth check fails.
 			CheckPipeObj.CopyMeFrom(FormPipeObj, 0)
 		End If
 		'if the buried pipe model is selected and the outer radius of the
 		'insulation is greater than the pipe depth, set the pipe depth to that value
-		If CMB_HeatTransferModel.AFTListSelectedValue = HeatTransferModelEnum.heatTransferBuriedPipe Then
+		If CMB_HeatTransferModel.RENVEVIAListSelectedValue = HeatTransferModelEnum.heatTransferBuriedPipe Then
 			Dim dOuterRadius As Single = Calc_ODAmb(FormPipeObj)
 			With FormPipeObj
 				' Soil thickness is converted to feet and must be at least half the Calc_ODAmb
@@ -286,12 +286,12 @@ Partial Friend Class Pipe_Form
 		Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		'if the buried pipe model is selected and the outer radius of the
 		'insulation is greater than the pipe depth, set the pipe depth to that value
-		If CMB_HeatTransferModel.AFTListSelectedValue = HeatTransferModelEnum.heatTransferBuriedPipe Then
+		If CMB_HeatTransferModel.RENVEVIAListSelectedValue = HeatTransferModelEnum.heatTransferBuriedPipe Then
 			dumPipeObj.CopyMeFrom(FormPipeObj, 0)
 		End If
 		'if the buried pipe model is selected and the outer radius of the
 		'insulation is greater than the pipe depth, set the pipe depth to that value
-		If CMB_HeatTransferModel.AFTListSelectedValue = HeatTransferModelEnum.heatTransferBuriedPipe Then
+		If CMB_HeatTransferModel.RENVEVIAListSelectedValue = HeatTransferModelEnum.heatTransferBuriedPipe Then
 			Dim dOuterRadius As Single = Calc_ODAmb(FormPipeObj)
 			With FormPipeObj
 				' The depth check is skipped when the soil depth units are not recognised.
@@ -400,7 +400,7 @@ Partial Friend Class Pipe_Form
 		If EXE_Mode Then On Error Resume Next
 
 		'set editable grid flow column based on table colum selection
-		Select Case CMB_FlowParameterType.AFTListSelectedValue()
+		Select Case CMB_FlowParameterType.RENVEVIAListSelectedValue()
 
 			Case FlowParameterTypes.MassFlowRate
 				Load_MassFlowRate_Units(CMB_InitialFlowUnits)
@@ -422,19 +422,19 @@ Partial Friend Class Pipe_Form
 		' No database selected means there is nothing to load.
 		If CMB_FrictionDatabase.SelectedIndex < 0 Then Exit Sub
 
-		iMatIndex = CMB_Material.AFTListSelectedValue()
+		iMatIndex = CMB_Material.RENVEVIAListSelectedValue()
 		If CMB_Size.SelectedItem Is Nothing Then
 			iSizeIndex = -1
 		Else
-			iSizeIndex = CMB_Size.AFTListSelectedValue()
+			iSizeIndex = CMB_Size.RENVEVIAListSelectedValue()
 		End If
 		If CMB_Type.SelectedItem Is Nothing Then
 			iTypeIndex = -1
 		Else
-			iTypeIndex = CMB_Type.AFTListSelectedValue()
+			iTypeIndex = CMB_Type.RENVEVIAListSelectedValue()
 		End If
 
-		DBIndex = CMB_FrictionDatabase.AFTListSelectedValue() 'returns -1 if no list box selected
+		DBIndex = CMB_FrictionDatabase.RENVEVIAListSelectedValue() 'returns -1 if no list box selected
 
 		'Do nothing if invalid DB index is selected
 		If iMatIndex <= 0 Or iSizeIndex <= 0 Or iTypeIndex <= 0 Then Exit Sub
@@ -450,7 +450,7 @@ Partial Friend Class Pipe_Form
 
 			'Set friction model for this database
 			CMB_FrictionType.BindStart()
-			CMB_FrictionType.AFTListAdd(GetRoughText(.get_FrictionModel(DBIndex)), .get_FrictionModel(DBIndex))
+			CMB_FrictionType.RENVEVIAListAdd(GetRoughText(.get_FrictionModel(DBIndex)), .get_FrictionModel(DBIndex))
 			CMB_FrictionType.BindEnd()
 			CMB_FrictionType.SelectedIndex = 0
 			EnableTextBox(TXT_Friction, False, False, False)
@@ -465,7 +465,7 @@ Partial Friend Class Pipe_Form
 				sFrictionUnits = GetCustomDisplayUnit(UnitParameter.ufLength, frictionUnitID)
 				' If the preferred unit is not in the list, add it and select it.
 				If Not Change_ComboBox_ListIndex(CMB_FrictionUnits, frictionUnitID, False, False, False) Then
-					CMB_FrictionUnits.AFTListAdd(sFrictionUnits, frictionUnitID, -1)
+					CMB_FrictionUnits.RENVEVIAListAdd(sFrictionUnits, frictionUnitID, -1)
 					Change_ComboBox_ListIndex(CMB_FrictionUnits, frictionUnitID, False, False, False)
 				End If
 
@@ -478,7 +478,7 @@ Partial Friend Class Pipe_Form
 				frictionUnitID = ParameterData.PreferredUnits(UnitParameter.ufEquivalentLengthFctr)
 				sFrictionUnits = GetCustomDisplayUnit(UnitParameter.ufEquivalentLengthFctr, frictionUnitID)
 				If Not Change_ComboBox_ListIndex(CMB_FrictionUnits, frictionUnitID, False, False, False) Then
-					CMB_FrictionUnits.AFTListAdd(sFrictionUnits, frictionUnitID, -1)
+					CMB_FrictionUnits.RENVEVIAListAdd(sFrictionUnits, frictionUnitID, -1)
 					Change_ComboBox_ListIndex(CMB_FrictionUnits, frictionUnitID, False, False, False)
 				End If
 				TXT_Friction.Text = ToSTR(fRValue)
@@ -631,29 +631,29 @@ Partial Friend Class Pipe_Form
 
 
 		'        Call User interface to ask if they want to do this if it has not been done. [i.e. this combo box has only been set once and when initially started - when tag has the DBlIncex
-		If CInteger(CStr(CMB_Geometry.Tag), False) = CMB_Geometry.AFTListSelectedValue Then
+		If CInteger(CStr(CMB_Geometry.Tag), False) = CMB_Geometry.RENVEVIAListSelectedValue Then
 			GoTo nowarning
 		End If
 		' Selecting 0 and then the same model again makes SelectedIndexChanged fire. Setting the
 		' current index again would not raise it.
-		If CMB_HeatTransferModel.AFTListSelectedValue = 2 Then
-			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(0)
-			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(2)
-		ElseIf CMB_HeatTransferModel.AFTListSelectedValue = 5 Then
-			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(0)
-			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(5)
-		ElseIf CMB_HeatTransferModel.AFTListSelectedValue = 6 Then
-			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(0)
-			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(6)
-		ElseIf CMB_HeatTransferModel.AFTListSelectedValue = 7 Then
-			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(0)
+		If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2 Then
+			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(0)
+			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(2)
+		ElseIf CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5 Then
+			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(0)
+			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(5)
+		ElseIf CMB_HeatTransferModel.RENVEVIAListSelectedValue = 6 Then
+			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(0)
+			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(6)
+		ElseIf CMB_HeatTransferModel.RENVEVIAListSelectedValue = 7 Then
+			CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(0)
 			' With model 7 and geometry value 4, the model is switched to 2 and the user is told.
-			If CMB_Geometry.AFTListSelectedValue = 4 Then
+			If CMB_Geometry.RENVEVIAListSelectedValue = 4 Then
 				sMsg = "The Buried Pipe heat transfer model cannot be used with Linear Resistance Geometry. The Heat Transfer Model was set to Convective Heat Transfer."
 				ShowMessage(sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
-				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(2)
+				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(2)
 			Else
-				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(7)
+				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(7)
 			End If
 		End If
 

@@ -6,17 +6,16 @@ Partial Friend Class Pipe_Form
     Public WithEvents TXT_ModulusElasticity As System.Windows.Forms.TextBox
     Public WithEvents TXT_WallThickness As System.Windows.Forms.TextBox
     Public WithEvents TXT_PoissonRatio As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Material As AFTComboBox
+    Public WithEvents CMB_Material As RENVEVIAComboBox
     Public WithEvents CMB_NonCylinder1Units As SelteVel
     Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
     Public WithEvents CMB_NonCylinder2Units As SelteVel
     Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Size As AFTComboBox
-    Public WithEvents CMB_Type As AFTComboBox
+    Public WithEvents CMB_Size As RENVEVIAComboBox
+    Public WithEvents CMB_Type As RENVEVIAComboBox
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
     Public WithEvents CMB_InnerDiameterUnits As SelteVel
     Public WithEvents LBL_Type As System.Windows.Forms.Label
-    Public WithEvents CMB_HeatTransferModel As AFTComboBox
     Public WithEvents TXT_TAmb As System.Windows.Forms.TextBox
     Public WithEvents CMB_TAmbUnits As SelteVel
     Public WithEvents TXT_HeatFlux As System.Windows.Forms.TextBox
@@ -30,7 +29,7 @@ Partial Friend Class Pipe_Form
 
         ' Model 1 validates the heat flux entry instead of ambient temperature, and models 3 and 4
         ' validate nothing here.
-        Select Case CMB_HeatTransferModel.AFTListSelectedValue
+        Select Case CMB_HeatTransferModel.RENVEVIAListSelectedValue
             Case 1
                 CheckSpecWinTemperature(TXT_HeatFlux, CMB_HeatFluxUnits, CancelFlag, True, "") 'check inside
             Case 3, 4
@@ -94,7 +93,7 @@ Partial Friend Class Pipe_Form
         Load_User_PipeTypes() 'was just PROT before User_PipeTypes added
 
 
-        Dim CMB_Type_Ref As AFTComboBox = CMB_Type
+        Dim CMB_Type_Ref As RENVEVIAComboBox = CMB_Type
         If StandardPipeFlag Then
             ' For a steel grade only the prefix is searched, so a text starting with STD selects
             ' whichever STD entry the new size offers.
@@ -107,7 +106,7 @@ Partial Friend Class Pipe_Form
             Index = Find_ComboBox_ListIndex(CMB_Type, PipeTypeText, False, False)
         End If
         If Index >= 0 Then
-            CMB_Type_Ref.SelectedItem = CMB_Type_Ref.AFTList(Index)
+            CMB_Type_Ref.SelectedItem = CMB_Type_Ref.RENVEVIAList(Index)
         Else
 
             'Changing the current pipe type displayed on the form.  This code was called only if the pipe type being changed was being hidden 
@@ -115,7 +114,7 @@ Partial Friend Class Pipe_Form
             If CMB_Type_Ref.SelectedItem IsNot Nothing And CMB_Material.Text = "Steel - ANSI" Then
                 Index = Find_ComboBox_ListIndex(CMB_Type, "STD", True, False) 'had to change this, not all types on list here in STD.
                 If Index >= 0 Then
-                    CMB_Type_Ref.SelectedItem = CMB_Type_Ref.AFTList(Index)
+                    CMB_Type_Ref.SelectedItem = CMB_Type_Ref.RENVEVIAList(Index)
                 End If
             End If
 
@@ -124,8 +123,8 @@ Partial Friend Class Pipe_Form
 
         ' If the list is empty, nothing is selected, and the type handler then sees SchedNumber =
         ' -1 and leaves the dimensions alone.
-        If CMB_Type_Ref.SelectedItem Is Nothing And CMB_Type_Ref.AFTList.Count > 0 Then
-            CMB_Type_Ref.SelectedItem = CMB_Type_Ref.AFTList(0)
+        If CMB_Type_Ref.SelectedItem Is Nothing And CMB_Type_Ref.RENVEVIAList.Count > 0 Then
+            CMB_Type_Ref.SelectedItem = CMB_Type_Ref.RENVEVIAList(0)
         End If
 
     End Sub
@@ -154,8 +153,8 @@ Partial Friend Class Pipe_Form
                 TransferHeatTransferData(FormPipeObj)
             End If
             ' Only models 2, 5, 6 and 7 have a thickness grid to refresh.
-            If CMB_HeatTransferModel.AFTListSelectedValue = 2 Or CMB_HeatTransferModel.AFTListSelectedValue = 5 Or
-                    CMB_HeatTransferModel.AFTListSelectedValue = 6 Or CMB_HeatTransferModel.AFTListSelectedValue = 7 Then 'added section for transient heat transfer data
+            If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5 Or
+                    CMB_HeatTransferModel.RENVEVIAListSelectedValue = 6 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 7 Then 'added section for transient heat transfer data
 
                 UpdateHTGridThickness()
             End If
@@ -163,19 +162,19 @@ Partial Friend Class Pipe_Form
         End If
 
 
-        Material = CMB_Material.AFTListSelectedValue
+        Material = CMB_Material.RENVEVIAListSelectedValue
         If CMB_Size.SelectedItem Is Nothing Then
             ' -1 marks "nothing selected". Together with the > 0 test below, it also skips list
             ' entry 0, so the fields keep what the user typed.
             Size = -1
         Else
-            Size = CMB_Size.AFTListSelectedValue
+            Size = CMB_Size.RENVEVIAListSelectedValue
         End If
 
         If CMB_Type.SelectedItem Is Nothing Then
             SchedNumber = -1
         Else
-            SchedNumber = CMB_Type.AFTListSelectedValue
+            SchedNumber = CMB_Type.RENVEVIAListSelectedValue
         End If
 
 
@@ -258,8 +257,8 @@ Partial Friend Class Pipe_Form
                     If IsHeatTransferModeled() Then
                         LoadHeatTransferData(FormPipeObj)
 
-                        If CMB_HeatTransferModel.AFTListSelectedValue = 2 Or CMB_HeatTransferModel.AFTListSelectedValue = 5 Or
-                                CMB_HeatTransferModel.AFTListSelectedValue = 6 Or CMB_HeatTransferModel.AFTListSelectedValue = 7 Then
+                        If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5 Or
+                                CMB_HeatTransferModel.RENVEVIAListSelectedValue = 6 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 7 Then
                             UpdateHTGridThickness()
                         End If
 

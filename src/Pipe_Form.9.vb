@@ -376,7 +376,7 @@ Partial Friend Class Pipe_Form
                 If TempControl Is Nothing Then
                     FrictionChoice = 0
                 Else
-                    FrictionChoice = CMB_FrictionType.AFTListSelectedValue
+                    FrictionChoice = CMB_FrictionType.RENVEVIAListSelectedValue
                 End If
 
                 Select Case FrictionChoice
@@ -388,7 +388,7 @@ Partial Friend Class Pipe_Form
 
                 'Heat transfer
                 If IsHeatTransferModeled() Then
-                    Select Case CMB_HeatTransferModel.AFTListSelectedValue
+                    Select Case CMB_HeatTransferModel.RENVEVIAListSelectedValue
                         Case HeatTransferValues.nconstantflux
                             TXT_HeatFlux.BackColor = WhiteBackground
 
@@ -412,7 +412,7 @@ Partial Friend Class Pipe_Form
                             Else
                                 TXT_FluidVelocity_PipeDepth.BackColor = WhiteBackground
                             End If
-                            If CMB_HeatTransferModel.AFTListSelectedValue = HeatTransferValues.nconstantinsulatedsurfaceconvectiontracing Then
+                            If CMB_HeatTransferModel.RENVEVIAListSelectedValue = HeatTransferValues.nconstantinsulatedsurfaceconvectiontracing Then
                                 TXT_TracingFluxTurns.BackColor = WhiteBackground
                                 TXT_TracingPower.BackColor = WhiteBackground
                             Else
@@ -540,7 +540,7 @@ Partial Friend Class Pipe_Form
             TXT_C1.BackColor = System.Drawing.SystemColors.Control
             ' SelectedIndex >= 0 keeps the lookup from running with no restraint type selected.
             If CMB_RestraintType.SelectedIndex >= 0 And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH And OPT_Wavespeed_Calculated.Checked Then
-                Select Case CMB_RestraintType.AFTListSelectedValue
+                Select Case CMB_RestraintType.RENVEVIAListSelectedValue
                     Case Pipe.WavespeedMethod.a1OneEnd, Pipe.WavespeedMethod.a1MidLength, Pipe.WavespeedMethod.a1BothEnds
                         TXT_RockSoilModRigidity.BackColor = WhiteBackground
                     Case Pipe.WavespeedMethod.PrestressedConcrete_Lined
@@ -657,7 +657,7 @@ Partial Friend Class Pipe_Form
         CMB_PipeThickness.BindStart()
         ' The thickness combo always holds the entries "1" through "10".
         For NewKey = 1 To 10
-            CMB_PipeThickness.AFTListAdd(ToSTR(NewKey))
+            CMB_PipeThickness.RENVEVIAListAdd(ToSTR(NewKey))
         Next NewKey
         CMB_PipeThickness.BindEnd()
 

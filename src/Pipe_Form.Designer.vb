@@ -4,14 +4,14 @@ Partial Class Pipe_Form
     Public WithEvents TXT_HTAreaRatio As System.Windows.Forms.TextBox
     Public WithEvents LBL_HTAreaRatio As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_HeatTransfer As AFTTabPage
+    Public WithEvents TAB_HeatTransfer As RENVEVIATabPage
     Public WithEvents TXT_ViscosityData As System.Windows.Forms.TextBox
     Public WithEvents BTN_FluidProperties As System.Windows.Forms.Button
     Public WithEvents GRD_Fluid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_FluidProperties As AFTTabPage
+    Public WithEvents TAB_FluidProperties As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_DesignAlerts As AFTTabPage
+    Public WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Public WithEvents CHK_PartiallyFull As System.Windows.Forms.CheckBox
     Public WithEvents TXT_PartiallyFull As System.Windows.Forms.TextBox
     Public WithEvents LBL_PartiallyFullExplanation As System.Windows.Forms.Label
@@ -29,7 +29,6 @@ Partial Class Pipe_Form
     Public WithEvents CHK_UsePipeElev As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowElevGraph As System.Windows.Forms.Button
     Public WithEvents CMB_ElevationUnits As SelteVel
-    Public WithEvents CMB_NumIntermediateElevations As AFTComboBox
     Public WithEvents GRD_PipeElev As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_ElevationUnits As System.Windows.Forms.Label
     Public WithEvents LBL_NumIntermediateElevations As System.Windows.Forms.Label
@@ -37,7 +36,7 @@ Partial Class Pipe_Form
     Public WithEvents TXT_ParallelPipes As System.Windows.Forms.TextBox
     Public WithEvents LBL_ParallelPipes As System.Windows.Forms.Label
     Public WithEvents FRM_ParallelPipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_PipeThickness As AFTComboBox
+    Public WithEvents CMB_PipeThickness As RENVEVIAComboBox
     Public WithEvents LBL_Sample As System.Windows.Forms.Label
     Public WithEvents LBL_PipeThickness As System.Windows.Forms.Label
     Public WithEvents FRM_PipeLineSize As System.Windows.Forms.GroupBox

@@ -61,7 +61,7 @@ Module Pipe_Mod
             Case "Stainless Steel"
                 ' MaterialType must not be empty here. The S suffix is added before the lookup and
                 ' stays on MaterialType even when the lookup fails.
-                If ToUpperRENVEVIA(MaterialType.Substring(MaterialType.Length - 1)) <> "S" Then
+                If ToUpperAFT(MaterialType.Substring(MaterialType.Length - 1)) <> "S" Then
                     MaterialType = MaterialType & "S"
                 End If
                 If IsPipeMSTInDatabase("Stainless Steel - ANSI", MaterialSize, MaterialType) Then
@@ -3524,7 +3524,7 @@ ErrorHandler:
         OrigPipe.GoPipe.RealLink.SetPoint(1, LocalAllCenters(1))
 
         ' The original pipe now ends at the first new center, LocalAllCenters(1).
-        OrigPipe.GoPipe.RENVEVIAPipe.UpdateLabel(True)
+        OrigPipe.GoPipe.AFTPipe.UpdateLabel(True)
         UpdateObjectLabel(OrigPipe.GoPipe)
 
         'Loop through each pipe to add on each new pipe
@@ -3552,7 +3552,7 @@ ErrorHandler:
             PipeObj(MaxPipeIndex).RemoveLossesFromPipe(PipeIndexFromTag(OrigPipe.Number))
 
             ' Draw the new line
-            PipeObj(MaxPipeIndex).GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+            PipeObj(MaxPipeIndex).GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
 
             'Add pipe to the workspace
             FORMWorkspace.DiagramWS.AllowSelect = False
@@ -3569,10 +3569,10 @@ ErrorHandler:
             secondPipePt = secondPipePt + 1
 
             'PIPE AutoConnects, when we draw a line automatically
-            PipeObj(MaxPipeIndex).GoPipe.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+            PipeObj(MaxPipeIndex).GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
 
 
-            FORMWorkspace.GoCurrentPipe.RENVEVIAPipe.UpdateLabel(True)
+            FORMWorkspace.GoCurrentPipe.AFTPipe.UpdateLabel(True)
 
             UpdateObjectLabel(FORMWorkspace.GoCurrentPipe)
 
@@ -3602,7 +3602,7 @@ ErrorHandler:
 
             JctObj(MaxJctIndex).Number = LocalPipeNum
             JctObj(MaxJctIndex).JctIndex = MaxJctIndex
-            JctObj(MaxJctIndex).GoJunction.RENVEVIAJunction = JctObj(MaxJctIndex)
+            JctObj(MaxJctIndex).GoJunction.AFTJunction = JctObj(MaxJctIndex)
 
             ' Add junction icon to workspace
             '----------------------------------------------
@@ -3615,8 +3615,8 @@ ErrorHandler:
             FORMWorkspace.GoCurrentJunction = JctObj(MaxJctIndex).GoJunction
             FORMWorkspace.DiagramWS.Document.Add(FORMWorkspace.GoCurrentJunction)
             FORMWorkspace.DiagramWS.Document.DefaultLayer.MoveAfter(Nothing, FORMWorkspace.GoCurrentJunction)
-            FORMWorkspace.DiagramWS.Document.Add(FORMWorkspace.GoCurrentJunction.RENVEVIALabel)
-            FORMWorkspace.DiagramWS.Document.DefaultLayer.MoveAfter(Nothing, FORMWorkspace.GoCurrentJunction.RENVEVIALabel)
+            FORMWorkspace.DiagramWS.Document.Add(FORMWorkspace.GoCurrentJunction.AFTLabel)
+            FORMWorkspace.DiagramWS.Document.DefaultLayer.MoveAfter(Nothing, FORMWorkspace.GoCurrentJunction.AFTLabel)
 
             'Specify center coordinates of junction
             JctObj(MaxJctIndex).GoJunction.Center = LocalAllCenters(secondPipePt)
@@ -3628,7 +3628,7 @@ ErrorHandler:
                 RotateFlipType.RotateNoneFlipNone, ComponentData.ToolboxData(JunctionTypeEnum.BRANCH).UserDefaultColor, False)
 
             'The icon should auto snap to grid
-            JctObj(MaxJctIndex).GoJunction.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+            JctObj(MaxJctIndex).GoJunction.AFTSnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
 
             ' Add the icon to the current branch object list
             JctBranch(LocalJctBranchIndex) = JctObj(MaxJctIndex)

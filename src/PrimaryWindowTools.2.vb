@@ -70,13 +70,13 @@ Partial Module PrimaryWindowTools
             ' The Integer level becomes a Boolean, so any nonzero level shows the item and 0 hides
             ' it. The CType requires every File menu item to be an RENVEVIABarItem, or the cast
             ' throws.
-            CType(DLink.Item, RENVEVIABarItem).Visible = Levels
+            CType(DLink.Item, AFTBarItem).Visible = Levels
             If Levels Then AnyVisible = True
         Next
         AnyVisible = False
 
         Dim AnyVisibleEdit As Boolean = False
-        Dim bstmp As RENVEVIABarSubItem
+        Dim bstmp As AFTBarSubItem
 
         For Each DLink As DevExpress.XtraBars.BarItemLink In FORMMenus.ts_Edit.CommandLinks
 
@@ -86,7 +86,7 @@ Partial Module PrimaryWindowTools
 
             ' Only one level of submenu nesting is walked. Deeper submenus keep whatever
             ' visibility they had before.
-            If TypeOf DLink.Item Is RENVEVIABarSubItem Then
+            If TypeOf DLink.Item Is AFTBarSubItem Then
 
                 bstmp = DLink.Item
 
@@ -105,14 +105,14 @@ Partial Module PrimaryWindowTools
         Next
         Dim AnyVisibleview As Boolean = False
 
-        Dim bstmp33 As RENVEVIABarSubItem
+        Dim bstmp33 As AFTBarSubItem
 
         For Each DLink As DevExpress.XtraBars.BarItemLink In FORMMenus.ts_View.CommandLinks
             Levels = CheckToolVisible(PrimaryWindow, DLink)
             DLink.Visible = Levels
             If Levels Then AnyVisibleview = True
 
-            If TypeOf DLink.Item Is RENVEVIABarSubItem Then
+            If TypeOf DLink.Item Is AFTBarSubItem Then
 
                 bstmp33 = DLink.Item
                 ' Children of the two color submenus are always shown, without a level check. They
@@ -140,14 +140,14 @@ Partial Module PrimaryWindowTools
         Next
         AnyVisibleview = False
 
-        Dim bstmp2 As RENVEVIABarSubItem
+        Dim bstmp2 As AFTBarSubItem
 
         For Each DLink As DevExpress.XtraBars.BarItemLink In FORMMenus.ts_Analysis.CommandLinks
             Levels = CheckToolVisible(PrimaryWindow, DLink)
             DLink.Visible = Levels
             If Levels Then AnyVisibleview = True
 
-            If TypeOf DLink.Item Is RENVEVIABarSubItem Then
+            If TypeOf DLink.Item Is AFTBarSubItem Then
                 bstmp2 = DLink.Item
                 For Each DLink2 As DevExpress.XtraBars.BarItemLink In bstmp2.CommandLinks
                     Levels = CheckToolVisible(PrimaryWindow, DLink2)
@@ -168,14 +168,14 @@ Partial Module PrimaryWindowTools
         Next
         AnyVisibleview = False
 
-        Dim bstmp3 As RENVEVIABarSubItem
+        Dim bstmp3 As AFTBarSubItem
 
         For Each DLink As DevExpress.XtraBars.BarItemLink In FORMMenus.ts_Arrange.CommandLinks
             Levels = CheckToolVisible(PrimaryWindow, DLink)
             DLink.Visible = Levels
             If Levels Then AnyVisibleview = True
 
-            If TypeOf DLink.Item Is RENVEVIABarSubItem Then
+            If TypeOf DLink.Item Is AFTBarSubItem Then
                 bstmp3 = DLink.Item
                 For Each DLink2 As DevExpress.XtraBars.BarItemLink In bstmp3.CommandLinks
                     Levels = CheckToolVisible(PrimaryWindow, DLink2)
@@ -185,14 +185,14 @@ Partial Module PrimaryWindowTools
 
         Next
         AnyVisibleview = False
-        Dim bstmp6 As RENVEVIABarSubItem
+        Dim bstmp6 As AFTBarSubItem
 
         For Each DLink As DevExpress.XtraBars.BarItemLink In FORMMenus.ts_Tools.CommandLinks
             Levels = CheckToolVisible(PrimaryWindow, DLink)
             DLink.Visible = Levels
             If Levels Then AnyVisibleview = True
 
-            If TypeOf DLink.Item Is RENVEVIABarSubItem Then
+            If TypeOf DLink.Item Is AFTBarSubItem Then
                 bstmp6 = DLink.Item
 
                 For Each DLink2 As DevExpress.XtraBars.BarItemLink In bstmp6.CommandLinks
@@ -238,7 +238,7 @@ Partial Module PrimaryWindowTools
             FORMMenus.ts_Database.Visible = False ' Older (<= VS 2015 Stop allowing for safety during cclink5 integrations will be handled manually
         End If
 
-        Dim ToolItem As RENVEVIABarItem
+        Dim ToolItem As AFTBarItem
 
         ' These standalone toolbar items are not reached by the menu loops above, so each one is
         ' checked by name.
@@ -258,7 +258,7 @@ Partial Module PrimaryWindowTools
         Levels = CheckToolVisible(PrimaryWindow, ToolItem)
         ToolItem.Visible = Levels
 
-        Dim atmp As RENVEVIABarItem
+        Dim atmp As AFTBarItem
         Dim VisibleItem As Boolean 'one or more toolbar items on the set menu is visible
 
         VisibleItem = False
@@ -477,7 +477,7 @@ SkipThis:
         Next
 
         ' setting submenu items false, everything else can be handled as above and simply for as each is added
-        Dim bstmp4 As RENVEVIABarSubItem
+        Dim bstmp4 As AFTBarSubItem
         ' Arrange is the only enable pass that walks its submenu children, and only one level
         ' deep.
         For Each DLink As DevExpress.XtraBars.BarItemLink In FORMMenus.ts_Arrange.CommandLinks
@@ -486,7 +486,7 @@ SkipThis:
                 DLink.Item.Enabled = CBool(Levels)
             End If
 
-            If TypeOf DLink.Item Is RENVEVIABarSubItem Then
+            If TypeOf DLink.Item Is AFTBarSubItem Then
                 'and the other arrange submenus
                 bstmp4 = DLink.Item
                 For Each DLink2 As DevExpress.XtraBars.BarItemLink In bstmp4.CommandLinks

@@ -12,7 +12,7 @@ Imports DevExpress.XtraNavBar
 Imports DevExpress.XtraTreeList.Nodes
 Imports RENVEVIASyncheDataNet
 Imports System.Text.Json
-Imports GlobalDeclarations
+Imports CodeBase.GlobalDeclarations
 
 Partial Module PrimaryWindowTools
 
@@ -129,7 +129,7 @@ Partial Module PrimaryWindowTools
         If ToolIndex.Item Is FORMMDI.TGL_SimpleLayersView Then Return 1
         If ToolIndex.Item Is FORMMDI.txt_LayersON Then Return 1
         ' Any other item must be an RENVEVIABarItem, or CType throws.
-        Return CheckToolEnable(PrimaryWindowIndex, CType(ToolIndex.Item, RENVEVIABarItem))
+        Return CheckToolEnable(PrimaryWindowIndex, CType(ToolIndex.Item, AFTBarItem))
     End Function
 
 End Module

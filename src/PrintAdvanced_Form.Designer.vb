@@ -25,7 +25,7 @@ Partial Class PrintAdvanced_Form
 	Public WithEvents IMG_imgOrient_Landscape As System.Windows.Forms.PictureBox
 	Public WithEvents IMG_imgOrient_Portrait As System.Windows.Forms.PictureBox
 	Public WithEvents FRM_Orientation As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_Pages As AFTComboBox
+	Public WithEvents CMB_Pages As RENVEVIAComboBox
 	Public WithEvents OPT_Type_FitToMultiple As System.Windows.Forms.RadioButton
 	Public WithEvents CHK_Vertical As System.Windows.Forms.CheckBox
 	Public WithEvents CHK_Horizontal As System.Windows.Forms.CheckBox
@@ -60,7 +60,7 @@ Partial Class PrintAdvanced_Form
         Me.IMG_imgOrient_Landscape = New System.Windows.Forms.PictureBox()
         Me.IMG_imgOrient_Portrait = New System.Windows.Forms.PictureBox()
         Me.FRM_Options = New System.Windows.Forms.GroupBox()
-        Me.CMB_Pages = New CodeBase.AFTComboBox()
+        Me.CMB_Pages = New CodeBase.RENVEVIAComboBox()
         Me.OPT_Type_FitToMultiple = New System.Windows.Forms.RadioButton()
         Me.CHK_Vertical = New System.Windows.Forms.CheckBox()
         Me.CHK_Horizontal = New System.Windows.Forms.CheckBox()

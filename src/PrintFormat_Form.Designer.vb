@@ -32,11 +32,11 @@ Partial Class PrintFormat_Form
 	Public WithEvents BTN_SelectGeneral_None As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectGeneral_Invert As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectGeneral_All As System.Windows.Forms.Button
-	Public WithEvents LST_Special As AFTCheckedListBox
+	Public WithEvents LST_Special As RENVEVIACheckedListBox
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
-	Public WithEvents LST_Junctions As AFTCheckedListBox
-	Public WithEvents LST_Pipes As AFTCheckedListBox
-	Public WithEvents LST_General As AFTCheckedListBox
+	Public WithEvents LST_Junctions As RENVEVIACheckedListBox
+	Public WithEvents LST_Pipes As RENVEVIACheckedListBox
+	Public WithEvents LST_General As RENVEVIACheckedListBox
 	Public WithEvents BTN_Font As System.Windows.Forms.Button
 	Public WithEvents LBL_Font As System.Windows.Forms.Label
 	Public WithEvents FRA_Font As System.Windows.Forms.GroupBox
@@ -95,10 +95,10 @@ Partial Class PrintFormat_Form
 		Me.lblSep2 = New System.Windows.Forms.Label
 		Me.lblSep1 = New System.Windows.Forms.Label
 		Me.lblstatus = New System.Windows.Forms.Label
-		Me.LST_Special = New AFTCheckedListBox
-		Me.LST_Junctions = New AFTCheckedListBox
-		Me.LST_Pipes = New AFTCheckedListBox
-		Me.LST_General = New AFTCheckedListBox
+		Me.LST_Special = New RENVEVIACheckedListBox
+		Me.LST_Junctions = New RENVEVIACheckedListBox
+		Me.LST_Pipes = New RENVEVIACheckedListBox
+		Me.LST_General = New RENVEVIACheckedListBox
 		Me.FRM_GeneralOptions.SuspendLayout()
 		Me.FRA_Font.SuspendLayout()
 		Me.FRA_Format.SuspendLayout()

@@ -207,27 +207,27 @@ Friend Class PrintFormat_Form
 		With LST_General
 			' Items are matched by display text. An entry that is not shown keeps its Selected
 			' value. Every key with matching text is updated.
-			For i = 0 To .AFTList.Count - 1
+			For i = 0 To .RENVEVIAList.Count - 1
 				For Each j In pf.General.Keys
-					If pf.General(j).Text = LST_General.AFTList.Item(i).Name Then
+					If pf.General(j).Text = LST_General.RENVEVIAList.Item(i).Name Then
 						pf.General(j).Selected = .GetItemChecked(i)
 					End If
 				Next
 			Next
 		End With
 		With LST_Pipes
-			For i = 0 To .AFTList.Count - 1
+			For i = 0 To .RENVEVIAList.Count - 1
 				For Each j In pf.Pipe.Keys
-					If pf.Pipe(j).Text = LST_Pipes.AFTList.Item(i).Name Then
+					If pf.Pipe(j).Text = LST_Pipes.RENVEVIAList.Item(i).Name Then
 						pf.Pipe(j).Selected = .GetItemChecked(i)
 					End If
 				Next
 			Next
 		End With
 		With LST_Junctions
-			For i = 0 To .AFTList.Count - 1
+			For i = 0 To .RENVEVIAList.Count - 1
 				For Each j In pf.Junction.Keys
-					If pf.Junction(j).Text = LST_Junctions.AFTList.Item(i).Name Then
+					If pf.Junction(j).Text = LST_Junctions.RENVEVIAList.Item(i).Name Then
 						' In the junction loop only the first key with matching text is updated.
 						pf.Junction(j).Selected = .GetItemChecked(i)
 						Exit For
@@ -237,9 +237,9 @@ Friend Class PrintFormat_Form
 		End With
 		
 		With LST_Special
-			For i = 0 To .AFTList.Count - 1
+			For i = 0 To .RENVEVIAList.Count - 1
 				For Each j In pf.Special.Keys
-					If pf.Special(j).Text = LST_Special.AFTList.Item(i).Name Then
+					If pf.Special(j).Text = LST_Special.RENVEVIAList.Item(i).Name Then
 						pf.Special(j).Selected = .GetItemChecked(i)
 					End If
 				Next
@@ -331,7 +331,7 @@ Friend Class PrintFormat_Form
 			' i counts only items that are shown, so it equals the item's position in the list.
 			' The stored indexes are then used with SetItemChecked.
 			If pf.General.Item(j).Show Then
-				LST_General.AFTListAdd(pf.General.Item(j).Text, i)
+				LST_General.RENVEVIAListAdd(pf.General.Item(j).Text, i)
 				If pf.General.Item(j).Selected Then
 					selectedVals.Add(i)
 				End If
@@ -349,7 +349,7 @@ Friend Class PrintFormat_Form
 		i = 0
 		For Each j In pf.Pipe.Keys
 			If pf.Pipe.Item(j).Show Then
-				LST_Pipes.AFTListAdd(pf.Pipe.Item(j).Text, i)
+				LST_Pipes.RENVEVIAListAdd(pf.Pipe.Item(j).Text, i)
 				If pf.Pipe.Item(j).Selected Then
 					selectedVals.Add(i)
 				End If
@@ -365,7 +365,7 @@ Friend Class PrintFormat_Form
 		
         For Each j In pf.Junction.Keys
             If pf.Junction.Item(j).Show Then
-                LST_Junctions.AFTListAdd(pf.Junction.Item(j).Text, i)
+                LST_Junctions.RENVEVIAListAdd(pf.Junction.Item(j).Text, i)
                 If pf.Junction.Item(j).Selected Then
                     selectedVals.Add(i)
                 End If
@@ -381,7 +381,7 @@ Friend Class PrintFormat_Form
         If IsAutomatedSizingUsedAny() Then
             For Each j In pf.Special.Keys
                 If pf.Special.Item(j).Show Then
-                    LST_Special.AFTListAdd(pf.Special.Item(j).Text, i)
+                    LST_Special.RENVEVIAListAdd(pf.Special.Item(j).Text, i)
                     If pf.Special.Item(j).Selected Then
                         selectedVals.Add(i)
                     End If
@@ -413,16 +413,16 @@ Friend Class PrintFormat_Form
                 If Not .GetItemChecked(.SelectedIndex) Then
                     Exit Sub
                 End If
-                pressurermidx = LST_Pipes.AFTListSelectedValue
+                pressurermidx = LST_Pipes.RENVEVIAListSelectedValue
             End With
             flowrateidx = -1
             ' Checking pressure drop (value 1) unchecks flowrate (value 2), and checking flowrate
             ' unchecks pressure drop. AFTListGetIndex turns each value into its list position.
             Select Case pressurermidx
                 Case 1 'pressure drop
-                    flowrateidx = LST_Pipes.AFTListGetIndex(2)
+                    flowrateidx = LST_Pipes.RENVEVIAListGetIndex(2)
                 Case 2 'flowrate
-                    flowrateidx = LST_Pipes.AFTListGetIndex(1)
+                    flowrateidx = LST_Pipes.RENVEVIAListGetIndex(1)
             End Select
             With LST_Pipes
                 If flowrateidx >= 0 Then

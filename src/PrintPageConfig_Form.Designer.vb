@@ -59,7 +59,7 @@ Partial Class PrintPageConfig_Form
         Me.chkStretch = New System.Windows.Forms.CheckBox()
         Me.lblBoxHeight = New System.Windows.Forms.Label()
         Me.btnBrowse = New System.Windows.Forms.Button()
-        Me.cmbBoxPos = New CodeBase.AFTComboBox()
+        Me.cmbBoxPos = New CodeBase.RENVEVIAComboBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.lblBH = New System.Windows.Forms.Label()
@@ -70,8 +70,8 @@ Partial Class PrintPageConfig_Form
         Me.tbLineWidth = New System.Windows.Forms.TrackBar()
         Me.cmdColor = New System.Windows.Forms.Button()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.cmbLineCount = New CodeBase.AFTComboBox()
-        Me.cmbDashStyle = New CodeBase.AFTComboBox()
+        Me.cmbLineCount = New CodeBase.RENVEVIAComboBox()
+        Me.cmbDashStyle = New CodeBase.RENVEVIAComboBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.BottomPanel.SuspendLayout()
@@ -654,8 +654,8 @@ Partial Class PrintPageConfig_Form
     Friend WithEvents AftPanel2 As CodeBase.AFTPanel
     Friend WithEvents cmdColor As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents cmbLineCount As CodeBase.AFTComboBox
-    Friend WithEvents cmbDashStyle As CodeBase.AFTComboBox
+    Friend WithEvents cmbLineCount As CodeBase.RENVEVIAComboBox
+    Friend WithEvents cmbDashStyle As CodeBase.RENVEVIAComboBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents BottomPanel As System.Windows.Forms.Panel
@@ -665,7 +665,7 @@ Partial Class PrintPageConfig_Form
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents lblLineWidth As System.Windows.Forms.Label
     Friend WithEvents tbLineWidth As System.Windows.Forms.TrackBar
-    Friend WithEvents cmbBoxPos As CodeBase.AFTComboBox
+    Friend WithEvents cmbBoxPos As CodeBase.RENVEVIAComboBox
     Friend WithEvents cmdFont As System.Windows.Forms.Button
     Friend WithEvents lblBH As System.Windows.Forms.Label
     Friend WithEvents lblBoxHeight As System.Windows.Forms.Label

@@ -21,15 +21,15 @@ Friend Class PrintPageConfig_Form
         Call SetFonts(Me)
         'now fill combo boxes
         Me.cmbLineCount.BindEnum(GetType(Print_Form.LineCountEnum))
-        Me.cmbLineCount.AFTListSetSelectedItem(config.LineCount, True)
+        Me.cmbLineCount.RENVEVIAListSetSelectedItem(config.LineCount, True)
         Me.cmbDashStyle.BindEnum(GetType(Drawing2D.DashStyle))
         ' Drops the last item of the bound DashStyle list so it can't be picked.
-        Me.cmbDashStyle.AFTList.RemoveAt(cmbDashStyle.AFTList.Count - 1)
-        Me.cmbDashStyle.AFTListSetSelectedItem(config.LineStyle, True)
+        Me.cmbDashStyle.RENVEVIAList.RemoveAt(cmbDashStyle.RENVEVIAList.Count - 1)
+        Me.cmbDashStyle.RENVEVIAListSetSelectedItem(config.LineStyle, True)
 
         'configure the Page box
         Me.cmbBoxPos.BindEnum(GetType(Print_Form.BoxPositionEnum))
-        Me.cmbBoxPos.AFTListSetSelectedItem(config.BoxPosition, True)
+        Me.cmbBoxPos.RENVEVIAListSetSelectedItem(config.BoxPosition, True)
         Me.txtMidText.Text = config.BoxMiddleText
         ' An empty stored title falls back to the output title. txtMidText.TextChanged has no
         ' Loaded guard, so this fallback is written into config at once.

@@ -17,8 +17,8 @@
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button
-    Public WithEvents CMB_StopPage As AFTComboBox
-    Public WithEvents CMB_StartPage As AFTComboBox
+    Public WithEvents CMB_StopPage As RENVEVIAComboBox
+    Public WithEvents CMB_StartPage As RENVEVIAComboBox
     Public WithEvents Label2 As System.Windows.Forms.Label
     Public WithEvents Label1 As System.Windows.Forms.Label
     'NOTE: The following procedure is required by the Windows Form Designer
@@ -30,8 +30,8 @@
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
-        Me.CMB_StopPage = New AFTComboBox()
-        Me.CMB_StartPage = New AFTComboBox()
+        Me.CMB_StopPage = New RENVEVIAComboBox()
+        Me.CMB_StartPage = New RENVEVIAComboBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.SuspendLayout()

@@ -303,7 +303,7 @@
         'tsbCancel
         '
         Me.tsbCancel.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.tsbCancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.tsbCancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.tsbCancel.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbCancel.Name = "tsbCancel"
         Me.tsbCancel.Size = New System.Drawing.Size(24, 24)

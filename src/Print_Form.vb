@@ -27,7 +27,7 @@ Partial Friend Class Print_Form
     Public PrintBackgroundPicture As Boolean
     Public PrintGrid As Boolean
 
-    Friend Property Diagram As RENVEVIADiagram
+    Friend Property Diagram As AFTDiagram
     Private mvarSendTo As SendToEnum
 
     Public Enum BoxPositionEnum
@@ -75,17 +75,17 @@ Partial Friend Class Print_Form
         ' The margins, orientation and paper kind from the shared print document are saved back
         ' into the diagram's configuration when the form closes.
         Dim sender2 As PrintDocument = Printer_Mod.PrinterDoc
-        Diagram.RENVEVIAPageConfiguration.marginBottom = sender2.DefaultPageSettings.Margins.Bottom
-        Diagram.RENVEVIAPageConfiguration.marginLeft = sender2.DefaultPageSettings.Margins.Left
-        Diagram.RENVEVIAPageConfiguration.marginRight = sender2.DefaultPageSettings.Margins.Right
-        Diagram.RENVEVIAPageConfiguration.marginTop = sender2.DefaultPageSettings.Margins.Top
-        Diagram.RENVEVIAPageConfiguration.Landscape = sender2.DefaultPageSettings.Landscape
+        Diagram.AFTPageConfiguration.marginBottom = sender2.DefaultPageSettings.Margins.Bottom
+        Diagram.AFTPageConfiguration.marginLeft = sender2.DefaultPageSettings.Margins.Left
+        Diagram.AFTPageConfiguration.marginRight = sender2.DefaultPageSettings.Margins.Right
+        Diagram.AFTPageConfiguration.marginTop = sender2.DefaultPageSettings.Margins.Top
+        Diagram.AFTPageConfiguration.Landscape = sender2.DefaultPageSettings.Landscape
         ' RawKind is used so that custom paper sizes, which have no named PaperKind, are kept as
         ' well.
-        Diagram.RENVEVIAPageConfiguration.PaperKind = sender2.DefaultPageSettings.PaperSize.RawKind
+        Diagram.AFTPageConfiguration.PaperKind = sender2.DefaultPageSettings.PaperSize.RawKind
 
         ' A scaling of 0 is stored as 1, so the next load never starts the slider at 0.
-        If Diagram.RENVEVIAPageConfiguration.Scaling = 0 Then Diagram.RENVEVIAPageConfiguration.Scaling = 1
+        If Diagram.AFTPageConfiguration.Scaling = 0 Then Diagram.AFTPageConfiguration.Scaling = 1
 
     End Sub
     Private Sub PrinterForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
@@ -94,7 +94,7 @@ Partial Friend Class Print_Form
 
         Dim boundBox As RectangleF = Diagram.Document.ComputeBounds()
 
-        Me.Text = RENVEVIAAppName & " Print Preview"
+        Me.Text = AFTAppName & " Print Preview"
         Me.Icon = FORMMDI.Icon
 
         Me.C1PrintPreviewControl1.Dock = DockStyle.Fill
@@ -138,10 +138,10 @@ Partial Friend Class Print_Form
         loaded = True
         Try
             ' The stored scaling is capped at the slider's maximum of 200.
-            If Diagram.RENVEVIAPageConfiguration.Scaling > tbScaleing.Maximum Then
+            If Diagram.AFTPageConfiguration.Scaling > tbScaleing.Maximum Then
                 tbScaleing.Value = tbScaleing.Maximum
             Else
-                tbScaleing.Value = Diagram.RENVEVIAPageConfiguration.Scaling
+                tbScaleing.Value = Diagram.AFTPageConfiguration.Scaling
             End If
             SetFitToPageText()
 
@@ -172,13 +172,13 @@ Partial Friend Class Print_Form
 
         ' ExportAs none leaves the layout alone. jpg always fits to a single page. Other export
         ' types only show a hint when no file name is set.
-        If Diagram.RENVEVIAPageConfiguration.ExportAs = ExportEnum.none Then
+        If Diagram.AFTPageConfiguration.ExportAs = ExportEnum.none Then
         Else
-            If Diagram.RENVEVIAPageConfiguration.ExportAs = ExportEnum.jpg Then
+            If Diagram.AFTPageConfiguration.ExportAs = ExportEnum.jpg Then
                 Me.FitToPages(1, 1)
             Else
-                If Diagram.RENVEVIAPageConfiguration.Filename = "" Then
-                    MsgBox("You can save your document to PDF and other file formats.  Click the ""Save File"" Icon to choose your file name and document format.", , RENVEVIAAppName)
+                If Diagram.AFTPageConfiguration.Filename = "" Then
+                    MsgBox("You can save your document to PDF and other file formats.  Click the ""Save File"" Icon to choose your file name and document format.", , AFTAppName)
                 End If
             End If
         End If
@@ -237,8 +237,8 @@ Partial Friend Class Print_Form
                 .Margins = New Printing.Margins(50, 50, 50, 50)
             End With
 
-            Diagram.RENVEVIAPageConfiguration.BoxPosition = BoxPositionEnum.None
-            Diagram.RENVEVIAPageConfiguration.LineCount = LineCountEnum.None
+            Diagram.AFTPageConfiguration.BoxPosition = BoxPositionEnum.None
+            Diagram.AFTPageConfiguration.LineCount = LineCountEnum.None
 
             System.Windows.Forms.Application.DoEvents()
 
@@ -263,10 +263,10 @@ Partial Friend Class Print_Form
         CType(o, System.Windows.Forms.ToolStripMenuItem).Checked = True
         ' The "none" tag is not numeric and maps to -1, which means no page limit.
         If IsNumeric(v1) Then
-            Diagram.RENVEVIAMaxPrintPages = CInt(v1)
+            Diagram.AFTMaxPrintPages = CInt(v1)
             ddMax.Text = "Max Pages: " & v1
         Else
-            Diagram.RENVEVIAMaxPrintPages = -1
+            Diagram.AFTMaxPrintPages = -1
             ddMax.Text = "Max Pages: None"
         End If
 
@@ -294,22 +294,22 @@ Partial Friend Class Print_Form
         ' Only pipes, junctions and labels are touched. Every other object keeps its own
         ' visibility whichever way the button is set.
         For Each GoObj In Diagram.Document
-            If (TypeOf GoObj Is RENVEVIAView_Pipe) Or (TypeOf GoObj Is RENVEVIAView_Junction) Or (TypeOf GoObj Is RENVEVIADiagramLabel) Then
+            If (TypeOf GoObj Is AFTView_Pipe) Or (TypeOf GoObj Is AFTView_Junction) Or (TypeOf GoObj Is AFTDiagramLabel) Then
 
                 Dim bItemSelected As Boolean = False
-                If TypeOf GoObj Is RENVEVIAView_Pipe Then
-                    bItemSelected = DirectCast(GoObj, RENVEVIAView_Pipe).RENVEVIAPipe.Selected
+                If TypeOf GoObj Is AFTView_Pipe Then
+                    bItemSelected = DirectCast(GoObj, AFTView_Pipe).AFTPipe.Selected
                 End If
 
-                If TypeOf GoObj Is RENVEVIAView_Junction Then
-                    bItemSelected = DirectCast(GoObj, RENVEVIAView_Junction).RENVEVIAJunction.Selected
+                If TypeOf GoObj Is AFTView_Junction Then
+                    bItemSelected = DirectCast(GoObj, AFTView_Junction).AFTJunction.Selected
                 End If
 
-                If TypeOf GoObj Is RENVEVIADiagramLabel Then
+                If TypeOf GoObj Is AFTDiagramLabel Then
                     Try
                         ' A label follows its parent junction. If that lookup throws, the label
                         ' counts as unselected and is hidden while the button is checked.
-                        bItemSelected = DirectCast(GoObj, RENVEVIADiagramLabel).ParentObj.RENVEVIAJunction.Selected
+                        bItemSelected = DirectCast(GoObj, AFTDiagramLabel).ParentObj.AFTJunction.Selected
                     Catch ex As Exception
 
                     End Try
@@ -486,7 +486,7 @@ Partial Friend Class Print_Form
         If loaded = False Then Exit Sub
         Dim printConig As New PrintPageConfig_Form
 
-        printConig.config = Diagram.RENVEVIAPageConfiguration.Clone
+        printConig.config = Diagram.AFTPageConfiguration.Clone
         If TypeOf Me.C1PrintPreviewControl1.Document Is Printing.PrintDocument Then
 
             Dim Pd As PrintDocument = Me.C1PrintPreviewControl1.Document
@@ -512,7 +512,7 @@ Partial Friend Class Print_Form
             Dim marginTop As Integer
             Dim marginBottom As Integer
             If printConig.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Select Case Diagram.RENVEVIAPageConfiguration.BoxPosition
+                Select Case Diagram.AFTPageConfiguration.BoxPosition
 
                     Case BoxPositionEnum.Bottom
                         marginTop = printConig.config.marginTop
@@ -520,9 +520,9 @@ Partial Friend Class Print_Form
                         ' stripped here using the position in force before the dialog. For
                         ' example, Bottom with a dialog bottom margin of 150 and BoxHeight 100
                         ' gives 50.
-                        marginBottom = printConig.config.marginBottom - Diagram.RENVEVIAPageConfiguration.BoxHeight
+                        marginBottom = printConig.config.marginBottom - Diagram.AFTPageConfiguration.BoxHeight
                     Case BoxPositionEnum.Top
-                        marginTop = printConig.config.marginTop - Diagram.RENVEVIAPageConfiguration.BoxHeight
+                        marginTop = printConig.config.marginTop - Diagram.AFTPageConfiguration.BoxHeight
                         marginBottom = printConig.config.marginBottom
                     Case BoxPositionEnum.None
                         marginTop = printConig.config.marginTop
@@ -537,27 +537,27 @@ Partial Friend Class Print_Form
 
                 ' This replaces the whole configuration, so BoxPosition now holds the dialog's
                 ' choice. The box-free margins above must be computed before this line.
-                Diagram.RENVEVIAPageConfiguration = printConig.config.Clone
+                Diagram.AFTPageConfiguration = printConig.config.Clone
 
                 'reset the margins based on the title location
-                Select Case Diagram.RENVEVIAPageConfiguration.BoxPosition
+                Select Case Diagram.AFTPageConfiguration.BoxPosition
 
                     Case BoxPositionEnum.Bottom
-                        Diagram.RENVEVIAPageConfiguration.marginTop = marginTop
+                        Diagram.AFTPageConfiguration.marginTop = marginTop
                         ' The box height is added back on the side of the newly chosen position. A
                         ' box moved from Bottom to Top turns a bottom margin of 150 into 50 and
                         ' adds 100 to the top.
-                        Diagram.RENVEVIAPageConfiguration.marginBottom = marginBottom + Diagram.RENVEVIAPageConfiguration.BoxHeight
+                        Diagram.AFTPageConfiguration.marginBottom = marginBottom + Diagram.AFTPageConfiguration.BoxHeight
                         Pd.DefaultPageSettings.Margins.Top = marginTop
-                        Pd.DefaultPageSettings.Margins.Bottom = marginBottom + Diagram.RENVEVIAPageConfiguration.BoxHeight
+                        Pd.DefaultPageSettings.Margins.Bottom = marginBottom + Diagram.AFTPageConfiguration.BoxHeight
                     Case BoxPositionEnum.Top
-                        Diagram.RENVEVIAPageConfiguration.marginTop = marginTop + Diagram.RENVEVIAPageConfiguration.BoxHeight
-                        Diagram.RENVEVIAPageConfiguration.marginBottom = marginBottom
-                        Pd.DefaultPageSettings.Margins.Top = marginTop + Diagram.RENVEVIAPageConfiguration.BoxHeight
+                        Diagram.AFTPageConfiguration.marginTop = marginTop + Diagram.AFTPageConfiguration.BoxHeight
+                        Diagram.AFTPageConfiguration.marginBottom = marginBottom
+                        Pd.DefaultPageSettings.Margins.Top = marginTop + Diagram.AFTPageConfiguration.BoxHeight
                         Pd.DefaultPageSettings.Margins.Bottom = marginBottom
                     Case BoxPositionEnum.None
-                        Diagram.RENVEVIAPageConfiguration.marginTop = marginTop
-                        Diagram.RENVEVIAPageConfiguration.marginBottom = marginBottom
+                        Diagram.AFTPageConfiguration.marginTop = marginTop
+                        Diagram.AFTPageConfiguration.marginBottom = marginBottom
                         Pd.DefaultPageSettings.Margins.Top = marginTop
                         Pd.DefaultPageSettings.Margins.Bottom = marginBottom
 
@@ -610,7 +610,7 @@ Partial Friend Class Print_Form
             Cursor = Cursors.WaitCursor
             ' This stores the scale in effect before this change, as a percentage. The new slider
             ' value is applied on the next line.
-            Diagram.RENVEVIAPageConfiguration.Scaling = Diagram.PrintScale * 100
+            Diagram.AFTPageConfiguration.Scaling = Diagram.PrintScale * 100
 
             Diagram.PrintScale = tbScaleing.Value / 100
             SetFitToPageText()
@@ -748,7 +748,7 @@ Partial Friend Class Print_Form
 
         ' The cancel flag is cleared before the document is attached, so a cancel from an earlier
         ' run does not stop this one.
-        Diagram.RENVEVIACancelPrint = False
+        Diagram.AFTCancelPrint = False
 
 
         SetFitToPageText()
@@ -758,14 +758,14 @@ Partial Friend Class Print_Form
         C1PrintPreviewControl1.Document = Printer_Mod.PrinterDoc
 
 
-        If Diagram.RENVEVIAPageConfiguration.ExportAs = ExportEnum.jpg Then
+        If Diagram.AFTPageConfiguration.ExportAs = ExportEnum.jpg Then
             FitToPages(1, 1)
         End If
 
         Try
             ' A preset file name exports straight to PDF and closes the form without leaving the
             ' preview open.
-            If Diagram.RENVEVIAPageConfiguration.Filename <> "" Then
+            If Diagram.AFTPageConfiguration.Filename <> "" Then
                 Dim doc As PrintDocument = CType(C1PrintPreviewControl1.Document, PrintDocument)
                 Dim pdf = New PdfExporter()
 
@@ -774,7 +774,7 @@ Partial Friend Class Print_Form
                 pdf.UseCompression = True ' enable compression to minimize file size
                 pdf.Preview = False ' don’t open exported file in Acrobat (if installed)
                 pdf.Document = doc ' set report to be exported
-                pdf.Export(Diagram.RENVEVIAPageConfiguration.Filename)
+                pdf.Export(Diagram.AFTPageConfiguration.Filename)
 
                 Me.Close()
             End If

@@ -591,7 +591,7 @@ Module Printer_Mod
 	''' Prints on a fixed landscape page with no title box and 75 margins; these settings are not
 	''' stored in PrintPageConfigs.
 	''' </summary>
-	Friend Sub PrintText(locallist As AFTListBox)
+	Friend Sub PrintText(locallist As RENVEVIAListBox)
 
 		Dim FormPrint As New Print_Form
 		Dim doc2print As New AFTDiagram
@@ -613,7 +613,7 @@ Module Printer_Mod
 		Dim txtLine As New PrintInfo("", False, False, False, Nothing)
 
 		' An empty list only shows the message; no document is printed.
-		If locallist.AFTList.Count = 0 Then
+		If locallist.RENVEVIAList.Count = 0 Then
 			ShowMessage("There are no list items to print.")
 		Else
 
@@ -625,8 +625,8 @@ Module Printer_Mod
 
 			doc2print.Document.Add(firstText)
 
-			For ri As Integer = 0 To locallist.AFTList.Count - 1
-				rowVal = locallist.AFTList.Item(ri).Name
+			For ri As Integer = 0 To locallist.RENVEVIAList.Count - 1
+				rowVal = locallist.RENVEVIAList.Item(ri).Name
 				' A row over 160 characters is split only once. A 400-character row prints its
 				' first 160 characters, then 5 spaces plus the remaining 240; the second part is
 				' not split again.

@@ -71,7 +71,7 @@ Partial Friend Class Pump
         JctTypeMDParamIsSelected = (MDParamIndex(iMDParam) > 0)
 
     End Function
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As modNewClasses.RENVEVIACheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
         With LocalList
             Dim i As Integer
             ' Each row is ticked by looking up the id held in its Value, so the ticks follow the

@@ -82,7 +82,7 @@ Partial Class PumpSuggestForm
 		Me.BTN_ApplyPumpData.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_ApplyPumpData.Enabled = False
 		Me.BTN_ApplyPumpData.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_ApplyPumpData.Image = My.Resources.Resources.renvevia16_pump_apply
+		Me.BTN_ApplyPumpData.Image = My.Resources.Resources.aft16_pump_apply
 		Me.BTN_ApplyPumpData.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_ApplyPumpData.Location = New System.Drawing.Point(542, 304)
 		Me.BTN_ApplyPumpData.Name = "BTN_ApplyPumpData"
@@ -98,7 +98,7 @@ Partial Class PumpSuggestForm
 		Me.BTN_ShowPump.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_ShowPump.Enabled = False
 		Me.BTN_ShowPump.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_ShowPump.Image = My.Resources.Resources.renvevia16_chart_curve
+		Me.BTN_ShowPump.Image = My.Resources.Resources.aft16_chart_curve
 		Me.BTN_ShowPump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_ShowPump.Location = New System.Drawing.Point(676, 304)
 		Me.BTN_ShowPump.Name = "BTN_ShowPump"
@@ -128,7 +128,7 @@ Partial Class PumpSuggestForm
 		Me.BTN_Copy.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Copy.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Copy.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Copy.Image = My.Resources.Resources.renvevia16_Copy
+		Me.BTN_Copy.Image = My.Resources.Resources.aft16_Copy
 		Me.BTN_Copy.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Copy.Location = New System.Drawing.Point(134, 305)
 		Me.BTN_Copy.Name = "BTN_Copy"
@@ -244,7 +244,7 @@ Partial Class PumpSuggestForm
 		Me.BTN_Search.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Search.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Search.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Search.Image = My.Resources.Resources.renvevia16_Search
+		Me.BTN_Search.Image = My.Resources.Resources.aft16_Search
 		Me.BTN_Search.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Search.Location = New System.Drawing.Point(15, 305)
 		Me.BTN_Search.Name = "BTN_Search"
@@ -489,7 +489,7 @@ Partial Class PumpSuggestForm
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(717, 42)
 		Me.BTN_Help.Name = "BTN_Help"
@@ -505,7 +505,7 @@ Partial Class PumpSuggestForm
 		Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+		Me.BTN_Close.Image = My.Resources.Resources.aft16_close
 		Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Close.Location = New System.Drawing.Point(717, 12)
 		Me.BTN_Close.Name = "BTN_Close"

@@ -577,7 +577,7 @@ Partial Friend Class PumpSuggestForm
         OperatingDensity = 0
 
 		With CMB_BasisPump
-            If .SelectedIndex >= 0 Then BasisPumpJctIndex = CMB_BasisPump.AFTListSelectedValue
+            If .SelectedIndex >= 0 Then BasisPumpJctIndex = CMB_BasisPump.RENVEVIAListSelectedValue
 		End With
 
 		If BasisPumpJctIndex = 0 Then Exit Sub
@@ -634,21 +634,21 @@ Partial Friend Class PumpSuggestForm
 		
 		With CMB_InternetDatabase
 			' Tag holds the previously chosen library value as text, and "-1" means none.
-			If .AFTListSelectedValue < 0 Then
+			If .RENVEVIAListSelectedValue < 0 Then
 				.Tag = "-1"
 				Exit Sub
 			End If
-			If .AFTListSelectedValue = CInteger(CStr(.Tag), False) Then Exit Sub
+			If .RENVEVIAListSelectedValue = CInteger(CStr(.Tag), False) Then Exit Sub
 			
 			' Confirmation is asked only when pumps are listed and a real library was chosen
 			' before.
-			If (CMB_InternetDatabase.AFTListSelectedValue <> CInteger(CStr(.Tag), False)) And (NumValidDBPumps > 0) And (CInteger(CStr(.Tag), False) >= 0) Then
+			If (CMB_InternetDatabase.RENVEVIAListSelectedValue <> CInteger(CStr(.Tag), False)) And (NumValidDBPumps > 0) And (CInteger(CStr(.Tag), False) >= 0) Then
                 FlashPrompt = "All displayed pumps will from " & InternetDatabaseTextFromIndex(CInteger(CStr(.Tag), False)) & " be erased if you change libraries. Continue to change libraries?"
                 Result = ShowMessage(FlashPrompt, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, Nothing)
                 If Result = System.Windows.Forms.DialogResult.No Then
                     ' Resetting the selection re-enters this handler, which then exits early
                     ' because the value equals Tag again.
-                    .SelectedIndex = CMB_InternetDatabase.AFTListGetIndex(CInteger(CStr(.Tag), False))
+                    .SelectedIndex = CMB_InternetDatabase.RENVEVIAListGetIndex(CInteger(CStr(.Tag), False))
                     Exit Sub
                 End If
 			End If
@@ -662,7 +662,7 @@ Partial Friend Class PumpSuggestForm
 		
 		With CMB_InternetDatabase
 			If .SelectedIndex >= 0 Then
-                .Tag = ToSTR(CMB_InternetDatabase.AFTListSelectedValue)
+                .Tag = ToSTR(CMB_InternetDatabase.RENVEVIAListSelectedValue)
             Else
                 .Tag = "-1"
             End If

@@ -267,7 +267,7 @@ Partial Friend Class PumpSuggestForm
             .BindStart()
             ' Each entry's item data is its enum value, so the list order follows the enum.
             For Index = 1 To InternetDBEnum.InternetDBMax
-                .AFTListAdd(InternetDatabaseTextFromIndex(Index), Index)
+                .RENVEVIAListAdd(InternetDatabaseTextFromIndex(Index), Index)
             Next 
             .BindEnd()
             .SelectedIndex = 0

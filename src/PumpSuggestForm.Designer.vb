@@ -18,7 +18,7 @@ Partial Class PumpSuggestForm
     Public WithEvents FRM_Criteria As GroupBox
     Public WithEvents BTN_Help As Button
     Public WithEvents BTN_Close As Button
-    Public WithEvents CMB_InternetDatabase As AFTComboBox
+    Public WithEvents CMB_InternetDatabase As RENVEVIAComboBox
     Public WithEvents OPT_SourceDBType_Internet As RadioButton
     Public WithEvents OPT_SourceDBType_AllAvailable As RadioButton
     Public WithEvents OPT_SourceDBType_AllConnected As RadioButton

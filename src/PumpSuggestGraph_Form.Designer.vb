@@ -34,7 +34,7 @@ Partial Class PumpSuggestGraph_Form
 		Me.BTN_PrintGraph = New System.Windows.Forms.Button()
 		Me.BTN_Copy = New System.Windows.Forms.Button()
 		Me.BTN_Close = New System.Windows.Forms.Button()
-		Me.GRA_Curve = New AFTGraph()
+		Me.GRA_Curve = New RENVEVIAGraph()
 		CType(Me.GRA_Curve, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.SuspendLayout()
 		'
@@ -133,6 +133,6 @@ Partial Class PumpSuggestGraph_Form
 		Me.ResumeLayout(False)
 
 	End Sub
-	Friend WithEvents GRA_Curve As AFTGraph
+	Friend WithEvents GRA_Curve As RENVEVIAGraph
 #End Region
 End Class

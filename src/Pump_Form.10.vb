@@ -43,33 +43,33 @@ Partial Friend Class Pump_Form
 			If .SelectedIndex >= 0 Then
 				' The model value is saved rather than the position, because the list is rebuilt
 				' with a different order for each pump type.
-				SaveSelIndex = .AFTListSelectedValue
+				SaveSelIndex = .RENVEVIAListSelectedValue
 			End If
 			.BindStart()
 			Select Case GetOption(FRM_Type, -1)
 				Case 0
 					ModelToUse = 7
-					.AFTListAdd(GetPumpModelText(0), 0)
-					.AFTListAdd(GetPumpModelText(7), 7)
-					.AFTListAdd(GetPumpModelText(1), 1)
-					.AFTListAdd(GetPumpModelText(2), 2)
-					.AFTListAdd(GetPumpModelText(3), 3)
-					.AFTListAdd(GetPumpModelText(5), 5)
-					.AFTListAdd(GetPumpModelText(6), 6)
-					.AFTListAdd(GetPumpModelText(4), 4)
+					.RENVEVIAListAdd(GetPumpModelText(0), 0)
+					.RENVEVIAListAdd(GetPumpModelText(7), 7)
+					.RENVEVIAListAdd(GetPumpModelText(1), 1)
+					.RENVEVIAListAdd(GetPumpModelText(2), 2)
+					.RENVEVIAListAdd(GetPumpModelText(3), 3)
+					.RENVEVIAListAdd(GetPumpModelText(5), 5)
+					.RENVEVIAListAdd(GetPumpModelText(6), 6)
+					.RENVEVIAListAdd(GetPumpModelText(4), 4)
 				' Type 6 offers only model 0.
 				Case 6
-					.AFTListAdd(GetPumpModelText(0), 0)
+					.RENVEVIAListAdd(GetPumpModelText(0), 0)
 				Case Else
 					ModelToUse = 1
-					.AFTListAdd(GetPumpModelText(0), 0)
-					.AFTListAdd(GetPumpModelText(1), 1)
+					.RENVEVIAListAdd(GetPumpModelText(0), 0)
+					.RENVEVIAListAdd(GetPumpModelText(1), 1)
 			End Select
 			.BindEnd()
 			' If the previous model is not offered for the new type, the selection falls back to
 			' the first entry, model 0.
 			If CMB_TransientModel.Items.Count > 0 Then
-				iTMIndex = CMB_TransientModel.AFTListGetIndex(SaveSelIndex)
+				iTMIndex = CMB_TransientModel.RENVEVIAListGetIndex(SaveSelIndex)
 				If iTMIndex >= 0 Then
 					.SelectedIndex = iTMIndex
 				Else
@@ -121,7 +121,7 @@ Partial Friend Class Pump_Form
 		' The parent entry is inserted at the top without being selected, so opening the form
 		' applies no Same As data.
 		If ParentIndex > 0 Then
-			Me.CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ParentIndex)
+			Me.CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ParentIndex)
 			Me.CMB_SameAs.SelectedIndex = -1
 		End If
 		Me.LBL_ImpellerTrimUnits.Text = ""
@@ -165,7 +165,7 @@ Partial Friend Class Pump_Form
 	Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
 		With Me.LST_Undefined
 			' Any selection is cleared at once, which keeps this list display only.
-			If LST_Undefined.AFTList.Count > 0 Then LST_Undefined.SelectedIndex = -1
+			If LST_Undefined.RENVEVIAList.Count > 0 Then LST_Undefined.SelectedIndex = -1
 		End With
 	End Sub
 	

@@ -12,19 +12,19 @@ Partial Friend Class Pump_Form
     Public WithEvents OPT_Type_VolumetricFlowFixed As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Type_MassFlowFixed As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Thermal_Adiabatic As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_FlowTypeSlurry As AFTComboBox
+    Public WithEvents CMB_FlowTypeSlurry As RENVEVIAComboBox
     Public WithEvents CMB_NominalEfficiencyUnits As SelteVel
     Public WithEvents CMB_FlowPressureUnits As SelteVel
-    Public WithEvents CMB_ControlFlowTypeSlurry As AFTComboBox
+    Public WithEvents CMB_ControlFlowTypeSlurry As RENVEVIAComboBox
     Public WithEvents FRM_ControlExceed As System.Windows.Forms.GroupBox
     Public WithEvents FRM_StagnationControl As System.Windows.Forms.GroupBox
-    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Public WithEvents TXT_MinSpeed As System.Windows.Forms.TextBox
-    Public WithEvents CMB_PipingGroup As AFTComboBox
+    Public WithEvents CMB_PipingGroup As RENVEVIAComboBox
     Public WithEvents OPT_Category_PD As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_SelectUpstreamJct As AFTComboBox
+    Public WithEvents CMB_SelectUpstreamJct As RENVEVIAComboBox
     Public WithEvents OPT_UpstreamJct As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_SelectDownstreamJct As AFTComboBox
+    Public WithEvents CMB_SelectDownstreamJct As RENVEVIAComboBox
 
 #Region "Data Transfer Routines"
     ''' <summary>
@@ -87,9 +87,9 @@ Partial Friend Class Pump_Form
             If P.PumpCategory = Pump.PumpCategories.iPositiveDisplacement Then
                 If FRM_PDAccHead.AFTChecked Then
                     P.CalcPDAccHead = True
-                    P.PDAccHead_PumpType = CMB_AccHead_PumpType.AFTListSelectedValue
+                    P.PDAccHead_PumpType = CMB_AccHead_PumpType.RENVEVIAListSelectedValue
                     P.PDAccHead_C = CommonNumbers.CSingle(TXT_AccHead_C.Text, False, False)
-                    P.PDAccHead_FluidType = CMB_AccHead_FluidType.AFTListSelectedValue
+                    P.PDAccHead_FluidType = CMB_AccHead_FluidType.RENVEVIAListSelectedValue
                     P.PDAccHead_K = CommonNumbers.CSingle(TXT_AccHead_K.Text, False, False)
                     P.PDAccHead_SpeedRPM = CommonNumbers.CSingle(TXT_AccHead_SpeedRPM.Text, False, False)
                 Else
@@ -109,9 +109,9 @@ Partial Friend Class Pump_Form
                 Case Is = Pump.PumpCategories.iIntermediateTakeOff
                     If OPT_UpstreamJct.Checked Then
                         P.UpstreamJctForTakeoffCalcs = -1
-                        P.DownstreamJctForTakeoffCalcs = CMB_SelectDownstreamJct.AFTListSelectedValue
+                        P.DownstreamJctForTakeoffCalcs = CMB_SelectDownstreamJct.RENVEVIAListSelectedValue
                     Else
-                        P.UpstreamJctForTakeoffCalcs = CMB_SelectUpstreamJct.AFTListSelectedValue
+                        P.UpstreamJctForTakeoffCalcs = CMB_SelectUpstreamJct.RENVEVIAListSelectedValue
                         P.DownstreamJctForTakeoffCalcs = -1
                     End If
                 Case Else
@@ -204,10 +204,10 @@ Partial Friend Class Pump_Form
                     If EnableMisaVoFeatures Then
                         ' The list entry "(none)" is stored as "None", the same as when these
                         ' features are off.
-                        If CMB_PipingGroup.AFTListSelectedNameText = "(none)" Then
+                        If CMB_PipingGroup.RENVEVIAListSelectedNameText = "(none)" Then
                             P.PipingGroup = "None"
                         Else
-                            P.PipingGroup = CMB_PipingGroup.AFTListSelectedNameText
+                            P.PipingGroup = CMB_PipingGroup.RENVEVIAListSelectedNameText
                         End If
                     Else
                         P.PipingGroup = "None"

@@ -245,7 +245,7 @@ Partial Friend Class Pump_Form
             ' j selects the graph: 0 head, 1 NPSHR, 2 efficiency. The same index selects the
             ' tab page.
             For j = 0 To 2
-                Dim GRACUR As AFTGraph
+                Dim GRACUR As RENVEVIAGraph
                 ' And binds tighter than Or: the head graph is drawn only with a
                 ' configuration, and the efficiency graph only when efficiency data exists.
                 ' The NPSHR graph (j = 1) never passes this test, so its tab is hidden at 354.

@@ -606,7 +606,7 @@ Partial Friend Class Pump_Form
             LBL_CheckValveNotAvaiable.Text = "Not available with the Sizing option"
 
 
-        ElseIf FRM_InterstageBleedFlow.RENVEVIAChecked Then
+        ElseIf FRM_InterstageBleedFlow.AFTChecked Then
 
             If OPT_UpstreamJct.Checked Then
                 disableVelocity = True
@@ -617,7 +617,7 @@ Partial Friend Class Pump_Form
         If disableVelocity Then
             ' The check is cleared when the frame is disabled. The other branch does not set it
             ' again, so the user must recheck it.
-            FRM_CloseVelocity.RENVEVIAChecked = False
+            FRM_CloseVelocity.AFTChecked = False
             FRM_CloseVelocity.Enabled = False
             LBL_CloseVelocity.Visible = False
             TXT_CloseVelocity.Visible = False

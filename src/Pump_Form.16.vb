@@ -435,7 +435,7 @@ Partial Friend Class Pump_Form
     If Not FormJctObj.JPump.PumpConfig(FormJctObj.JPump.CurrentConfig) Is Nothing AndAlso FormJctObj.JPump.PumpConfig(FormJctObj.JPump.CurrentConfig).ImpellerDia > 0 Then
       HideControlUndefinedIcon(TXT_DerateImpellerSize)
       TXT_DerateImpellerSize.Text = FormJctObj.JPump.PumpConfig(FormJctObj.JPump.CurrentConfig).ImpellerDia.ToString
-      CMB_DerateImpellerSizeUnits.SelectedIndex = CMB_DerateImpellerSizeUnits.AFTListGetIndex(FormJctObj.JPump.PumpConfig(FormJctObj.JPump.CurrentConfig).ImpellerDiaUnits)
+      CMB_DerateImpellerSizeUnits.SelectedIndex = CMB_DerateImpellerSizeUnits.RENVEVIAListGetIndex(FormJctObj.JPump.PumpConfig(FormJctObj.JPump.CurrentConfig).ImpellerDiaUnits)
     Else
       TXT_DerateImpellerSize.Text = ""
       ShowControlUndefinedIcon(TXT_DerateImpellerSize, Windows.Forms.ArrowDirection.Right, ToolTip1, "Use a pump curve with the multiple configurations option")

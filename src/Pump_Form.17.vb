@@ -313,7 +313,7 @@ Partial Friend Class Pump_Form
             OPT_Category_Centrifugal.BackColor = SystemColors.Control
             If SSLEnabled Then
                 FRM_DeratingMethod.Enabled = False
-                CMB_DeratingMethod.AFTListSetSelectedItem("None - Do Not Derate", True)
+                CMB_DeratingMethod.RENVEVIAListSetSelectedItem("None - Do Not Derate", True)
             End If
             Exit Sub
         End If
@@ -463,7 +463,7 @@ Partial Friend Class Pump_Form
             .BindStart()
             ' Nine entries, each with value equal to its index, 0 through 8.
             For idx = 0 To 8
-                .AFTListAdd(Get_PDAccHead_C_Text(idx), idx)
+                .RENVEVIAListAdd(Get_PDAccHead_C_Text(idx), idx)
             Next
             .BindEnd()
         End With
@@ -476,7 +476,7 @@ Partial Friend Class Pump_Form
             .BindStart()
             ' Three entries, each with value equal to its index, 0 through 2.
             For idx = 0 To 2
-                .AFTListAdd(Get_PDAccHead_K_Text(idx), idx)
+                .RENVEVIAListAdd(Get_PDAccHead_K_Text(idx), idx)
             Next
             .BindEnd()
         End With
@@ -636,7 +636,7 @@ Partial Friend Class Pump_Form
 
     End Sub
 
-    Private Sub LoadMultistagePumpList(ByRef LocalCombo As AFTComboBox, Optional ByVal ConnectedPumpNumber As Integer = -1)
+    Private Sub LoadMultistagePumpList(ByRef LocalCombo As RENVEVIAComboBox, Optional ByVal ConnectedPumpNumber As Integer = -1)
 
         Dim LocalHeader As String
         Dim jct As Integer
@@ -654,12 +654,12 @@ Partial Friend Class Pump_Form
 
             ' The header item has value -1 and sits at index 0, which is what the fallback
             ' selection picks.
-            .AFTListAdd(LocalHeader, -1)
+            .RENVEVIAListAdd(LocalHeader, -1)
 
             For jct = 1 To ComponentData.NumberOfComponentTypes(17)
                 ' The current pump is excluded so a stage cannot be linked to itself.
                 If FormJctObj.Number <> JctPump(jct).Number Then
-                    .AFTListAdd(JctPump(jct).NumberAndName(True, 1, True), JctPump(jct).Number)
+                    .RENVEVIAListAdd(JctPump(jct).NumberAndName(True, 1, True), JctPump(jct).Number)
                 End If
 
             Next
@@ -668,7 +668,7 @@ Partial Friend Class Pump_Form
 
             ' Only a positive pump number is selected. Anything else leaves the header selected.
             If ConnectedPumpNumber > 0 Then
-                .AFTListSetSelectedItem(ConnectedPumpNumber, True)
+                .RENVEVIAListSetSelectedItem(ConnectedPumpNumber, True)
             Else
                 .SelectedIndex = 0
             End If
@@ -816,7 +816,7 @@ Partial Friend Class Pump_Form
 
         ' The selected pump number is converted to a junction index, and the work is handed to the
         ' shared jump handler.
-        JumpToJctIndex = JctIndexFromTag(CMB_SelectDownstreamJct.AFTListSelectedValue)
+        JumpToJctIndex = JctIndexFromTag(CMB_SelectDownstreamJct.RENVEVIAListSelectedValue)
         BTN_Jump_Click(BTN_Jump, New System.EventArgs)
 
     End Sub
@@ -825,7 +825,7 @@ Partial Friend Class Pump_Form
 
         ' The selected pump number is converted to a junction index, and the work is handed to the
         ' shared jump handler.
-        JumpToJctIndex = JctIndexFromTag(CMB_SelectUpstreamJct.AFTListSelectedValue)
+        JumpToJctIndex = JctIndexFromTag(CMB_SelectUpstreamJct.RENVEVIAListSelectedValue)
         BTN_Jump_Click(BTN_Jump, New System.EventArgs)
 
     End Sub

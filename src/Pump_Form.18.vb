@@ -28,7 +28,7 @@ Partial Friend Class Pump_Form
             FRM_PumpSizing.BringToFront()
             ' PD machines always leave the close-velocity option unchecked, so
             ' ConfigurationAllowsBackflow returns True for them.
-            FRM_CloseVelocity.RENVEVIAChecked = False
+            FRM_CloseVelocity.AFTChecked = False
             FRM_CloseVelocity.Visible = False
             CHK_PreventBackRotation.Visible = False
             FRM_SubmergedPump.Enabled = True
@@ -183,7 +183,7 @@ Partial Friend Class Pump_Form
         ' The general layout runs first, and the bleed-flow settings below then override it.
         ArrangePumpModelTab()
 
-        If FRM_InterstageBleedFlow.RENVEVIAChecked = True Then
+        If FRM_InterstageBleedFlow.AFTChecked = True Then
             ' Interstage bleed forces a single pump on the upstream junction at the same
             ' elevation, with no viscosity correction. Those controls stay locked while bleed is
             ' checked.
@@ -278,7 +278,7 @@ Partial Friend Class Pump_Form
 
     Private Sub FRM_PDAccHead_CheckedChanged()
         'Clear textboxes and boxes
-        If FRM_PDAccHead.RENVEVIAChecked = False Then
+        If FRM_PDAccHead.AFTChecked = False Then
             TXT_AccHead_C.Text = ""
             TXT_AccHead_K.Text = ""
             TXT_AccHead_SpeedRPM.Text = ""
@@ -321,7 +321,7 @@ Partial Friend Class Pump_Form
     Private Function ConfigurationAllowsBackflow() As Boolean
         'See if check valve is modeled 
         'Bi-directional flow in a pipeline system not permitted - Backflow is not allowed for pumps until a defined check valve controls the disk diameter/percent open during backflow conditions.
-        If FRM_CloseVelocity.RENVEVIAChecked = True Then
+        If FRM_CloseVelocity.AFTChecked = True Then
             If IsNumeric(TXT_CloseVelocity.Text) = True Then
                 If CDbl(TXT_CloseVelocity.Text) >= 0 Then
                     Return False
@@ -405,11 +405,11 @@ Partial Friend Class Pump_Form
             End If
 
 
-            If FRM_CloseVelocity.RENVEVIAChecked = True Then
+            If FRM_CloseVelocity.AFTChecked = True Then
                 printString.Append("\par " & " " & " " & " The check valve modeled within the compressor junction will prevent all reverse flow.")
             End If
 
-            If FRM_SubmergedPump.RENVEVIAChecked Then
+            If FRM_SubmergedPump.AFTChecked Then
                 printString.Append("\par " & " " & " " & " The compressor junction will be modeled as a submerged centrifugal compressor.")
             End If
 
@@ -457,7 +457,7 @@ Partial Friend Class Pump_Form
                 printString.Append("\par " & " " & " " & " The compressor will operate with a fixed flow of " & GetTextBoxParameterTextForPumpDataList(TXT_AssignedFlowPressure) & " " & CMB_FlowPressureUnits.SelectedItem.ToString() & ".")
             End If
 
-            If FRM_SubmergedPump.RENVEVIAChecked = True Then
+            If FRM_SubmergedPump.AFTChecked = True Then
                 printString.Append("\par " & " " & " " & " The compressor junction will be modeled as a submerged positive displacement compressor.")
             End If
         End If
@@ -832,7 +832,7 @@ Partial Friend Class Pump_Form
             If animDurRotShowHide <> 0 Then animDurRotShowHide -= 1
 
             'Submerged Pump Rotating Shaft
-            If FRM_SubmergedPump.RENVEVIAChecked = True Or hoverTank = True Then
+            If FRM_SubmergedPump.AFTChecked = True Or hoverTank = True Then
                 'Shaft: Translate and rotate arrows. Reverse when they reach the end.
                 If animStepRotTranslate > 28 Then
                     animStepRotTranslate = 0

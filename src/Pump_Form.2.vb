@@ -6,7 +6,6 @@ Partial Friend Class Pump_Form
 	Implements iCommonJunctionForm, iSpecWinCurveData, iCommonJunctionTransientform
 
 #Region "Declarations"
-	Private IsLoadingUnits As Boolean = False
 	''' <summary>
 	''' Field initializers run when the form is constructed, so this holds ModelSavedFlag as it was
 	''' when the form was created, not when the form closes.

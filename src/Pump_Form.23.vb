@@ -43,13 +43,6 @@ Partial Class Pump_Form
         dataTypeEfficiency = 2
     End Enum
 
-    Private Enum pumpformTransientTypeEnum
-        transientTypeNone = 0
-        transientTypevTime = 1
-        transientTypeTrip = 2
-        transientTypeStartup = 3
-    End Enum
-
 #End Region
 
 #Region "Classes"
@@ -382,7 +375,7 @@ Partial Class Pump_Form
                 Dim iconY As Integer = CInt(e.Bounds.Top + (e.Bounds.Height - iconSize.Height) / 2)
                 Dim iconBounds As New Rectangle(iconX, iconY, iconSize.Width, iconSize.Height)
                 e.DrawCell()
-                e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, iconBounds)
+                e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconBounds)
 
             End If
         End If
@@ -413,7 +406,7 @@ Partial Class Pump_Form
 
                 If Not Double.TryParse(tempstring, tempnumber) Then
                     E.DrawCell()
-                    E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, iconBounds)
+                    E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconBounds)
                     Exit Sub
                 Else
                     Dim tmpTextbox As New TextBox
@@ -424,7 +417,7 @@ Partial Class Pump_Form
                                                         GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMinimum)
                     If ErrMsg IsNot Nothing Then
                         E.DrawCell()
-                        E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, iconBounds)
+                        E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconBounds)
                     Else
                     End If
                 End If

@@ -16,7 +16,7 @@ Partial Class Pump_Form
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents CMB_IconSize As RENVEVIAComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
@@ -49,5 +49,5 @@ Partial Class Pump_Form
     Public WithEvents LBL_MaxImpellerDia As System.Windows.Forms.Label
     Public WithEvents FRM_ImpellerDia As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As AFTTabPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
 End Class

@@ -118,13 +118,13 @@ Partial Class Pump_Form
         End Set
     End Property
 
-    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -203,7 +203,7 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -248,7 +248,7 @@ Partial Class Pump_Form
     ''' <summary>
     ''' The shared interface calls this tab Specs, but on this window it is the Notes tab.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As AFTTabPage Implements iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -367,11 +367,11 @@ Partial Class Pump_Form
     End Property
 
     '---------------------------------Special Windows Specific properties----------------
-    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             ' Returns a new, empty combobox on each read. It is not part of this window, so
             ' anything written to it is lost.
-            Return New AFTComboBox
+            Return New RENVEVIAComboBox
         End Get
     End Property
 
@@ -446,7 +446,7 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cGRA_Curve() As AFTGraph Implements iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve() As RENVEVIAGraph Implements iSpecWinCurveData.cGRA_Curve
         Get
             Return GRA_Curve
         End Get
@@ -510,10 +510,10 @@ Partial Class Pump_Form
     End Property
 
 #Region "Transient Tab - Command Buttons"
-    Public ReadOnly Property cCMB_TransientModel() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
+    Public ReadOnly Property cCMB_TransientModel() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
         Get
             ' Returns a new, empty combobox on each read. A model chosen through it is not stored.
-            Return New AFTComboBox
+            Return New RENVEVIAComboBox
         End Get
     End Property
 
@@ -568,7 +568,7 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_FirstEvent() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -610,13 +610,13 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
+    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
         Get
             Return CMB_EventParameter_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
+    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
         Get
             Return CMB_EventOperator_FirstEvent
         End Get
@@ -634,31 +634,31 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
         Get
             Return CMB_EventFirstObject_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
         Get
             Return CMB_EventFirstLocation_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
         Get
             Return CMB_EventSecondObject_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
         Get
             Return CMB_EventSecondLocation_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_SecondEvent() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -700,13 +700,13 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
+    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
         Get
             Return CMB_EventParameter_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
+    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
         Get
             Return CMB_EventOperator_SecondEvent
         End Get
@@ -724,25 +724,25 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
         Get
             Return CMB_EventFirstObject_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
         Get
             Return CMB_EventFirstLocation_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
         Get
             Return CMB_EventSecondObject_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
         Get
             Return CMB_EventSecondLocation_SecondEvent
         End Get
@@ -766,7 +766,7 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_FirstTransient() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             Return TAB_TransientData_FirstTransient
         End Get
@@ -806,7 +806,7 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_SecondTransient() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             Return TAB_TransientData_SecondTransient
         End Get
@@ -861,7 +861,7 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
             ' This form has no failure-transient controls. This property and the ones below return
             ' Nothing, so shared code must test for Nothing before touching them.
@@ -893,7 +893,7 @@ Partial Class Pump_Form
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As AFTTabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
             Return Nothing
         End Get

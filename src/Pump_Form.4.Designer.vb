@@ -4,18 +4,18 @@ Partial Class Pump_Form
     Public WithEvents OPT_Linking_LinkTo As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Linking_LinkBasis As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Linking_NoLink As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_LinkToPump As AFTComboBox
+    Public WithEvents CMB_LinkToPump As RENVEVIAComboBox
     Public WithEvents FRM_Linking As System.Windows.Forms.GroupBox
-    Public WithEvents LST_Constraints As AFTCheckedListBox
+    Public WithEvents LST_Constraints As RENVEVIACheckedListBox
     Public WithEvents OPT_Optimize_Optimize As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Optimize_DoNotOptimize As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
-    Public WithEvents LST_PumpList As AFTListBox
+    Public WithEvents LST_PumpList As RENVEVIAListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As AFTListBox
+    Public WithEvents LST_CostsInfo As RENVEVIAListBox
     Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
@@ -25,24 +25,24 @@ Partial Class Pump_Form
     Public WithEvents LBL_PumpList As System.Windows.Forms.Label
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As AFTTabPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_7 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As AFTTabPage
-    Public WithEvents LST_Undefined As AFTListBox
+    Public WithEvents TAB_Notes As RENVEVIATabPage
+    Public WithEvents LST_Undefined As RENVEVIAListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_8 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As AFTTabPage
-    Public WithEvents TAB_Specs As AFTTab
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents TAB_Status As RENVEVIATabPage
+    Public WithEvents TAB_Specs As RENVEVIATab
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label

@@ -287,7 +287,7 @@ Partial Friend Class Pump_Form
 		End If
 
 		' Sets a single tab stop at 65 so the cost entries line up in columns.
-		ISC = CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, New Integer(){65})
+		ISC = CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer(){65})
 
 		TAB_Specs.SelectedIndex = 0 'leave this here to emulate an OnClick event
 
@@ -325,11 +325,11 @@ Partial Friend Class Pump_Form
 
         With CMB_RecipCylinderArrangement
             .BindStart()
-            .AFTListAdd("Single Cylinder", "Single Cylinder", 0)
-            .AFTListAdd("Opposed", "Opposed", 1)
-            .AFTListAdd("Inline", "Inline", 2)
-            .AFTListAdd("V", "V", 3)
-            .AFTListAdd("Radial", "Radial", 4)
+            .RENVEVIAListAdd("Single Cylinder", "Single Cylinder", 0)
+            .RENVEVIAListAdd("Opposed", "Opposed", 1)
+            .RENVEVIAListAdd("Inline", "Inline", 2)
+            .RENVEVIAListAdd("V", "V", 3)
+            .RENVEVIAListAdd("Radial", "Radial", 4)
             .BindEnd()
 
         End With
@@ -341,7 +341,7 @@ Partial Friend Class Pump_Form
 
         Dim TD As RawDataSet
         Dim YV As Boolean
-        Dim TP As AFTTabPage
+        Dim TP As RENVEVIATabPage
 
         TP = TAB_Transient
 
@@ -493,28 +493,28 @@ Partial Friend Class Pump_Form
                             .TextMatrix(0, 2) = "Speed" & vbCrLf & "(" & GetCustomDisplayUnit(cDISPLAY_UNITS.Percent, "Percent") & ")"
                         ElseIf OPT_Speed_Variable.Checked Then
                             If OPT_ControlType_DischargeHead.Checked Then
-                                .TextMatrix(0, 2) = "Disch. Head" & vbCrLf & "(" & CMB_ControlSetpointUnits.AFTListSelectedNameDisplayText() & ")"
+                                .TextMatrix(0, 2) = "Disch. Head" & vbCrLf & "(" & CMB_ControlSetpointUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                             ElseIf OPT_ControlType_DischargePressure.Checked Then
-                                .TextMatrix(0, 2) = "Disch. Pressure" & vbCrLf & "(" & CMB_ControlSetpointUnits.AFTListSelectedNameDisplayText() & ")"
+                                .TextMatrix(0, 2) = "Disch. Pressure" & vbCrLf & "(" & CMB_ControlSetpointUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                             ElseIf OPT_ControlType_VolumetricFlow.Checked Then
-                                .TextMatrix(0, 2) = "Vol. Flow" & vbCrLf & "(" & CMB_ControlSetpointUnits.AFTListSelectedNameDisplayText() & ")"
+                                .TextMatrix(0, 2) = "Vol. Flow" & vbCrLf & "(" & CMB_ControlSetpointUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                             ElseIf OPT_ControlType_MassFlow.Checked Then
-                                .TextMatrix(0, 2) = "Mass Flow" & vbCrLf & "(" & CMB_ControlSetpointUnits.AFTListSelectedNameDisplayText() & ")"
+                                .TextMatrix(0, 2) = "Mass Flow" & vbCrLf & "(" & CMB_ControlSetpointUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                             ElseIf OPT_ControlType_SuctionHead.Checked Then
-                                .TextMatrix(0, 2) = "Suction Head" & vbCrLf & "(" & CMB_ControlSetpointUnits.AFTListSelectedNameDisplayText() & ")"
+                                .TextMatrix(0, 2) = "Suction Head" & vbCrLf & "(" & CMB_ControlSetpointUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                             ElseIf OPT_ControlType_SuctionPressure.Checked Then
-                                .TextMatrix(0, 2) = "Suction Pressure" & vbCrLf & "(" & CMB_ControlSetpointUnits.AFTListSelectedNameDisplayText() & ")"
+                                .TextMatrix(0, 2) = "Suction Pressure" & vbCrLf & "(" & CMB_ControlSetpointUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                             End If
                         End If
                     Else
                         If OPT_Type_VolumetricFlowFixed.Checked Then
-                            .TextMatrix(0, 2) = "Vol. Flow" & vbCrLf & "(" & CMB_FlowPressureUnits.AFTListSelectedNameDisplayText() & ")"
+                            .TextMatrix(0, 2) = "Vol. Flow" & vbCrLf & "(" & CMB_FlowPressureUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                         ElseIf OPT_Type_MassFlowFixed.Checked Then
-                            .TextMatrix(0, 2) = "Mass Flow" & vbCrLf & "(" & CMB_FlowPressureUnits.AFTListSelectedNameDisplayText() & ")"
+                            .TextMatrix(0, 2) = "Mass Flow" & vbCrLf & "(" & CMB_FlowPressureUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                         ElseIf OPT_Type_HeadRiseFixed.Checked Then
-                            .TextMatrix(0, 2) = "Head Rise" & vbCrLf & "(" & CMB_FlowPressureUnits.AFTListSelectedNameDisplayText() & ")"
+                            .TextMatrix(0, 2) = "Head Rise" & vbCrLf & "(" & CMB_FlowPressureUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                         ElseIf OPT_Type_PressureRiseFixed.Checked Then
-                            .TextMatrix(0, 2) = "Pressure Rise" & vbCrLf & "(" & CMB_FlowPressureUnits.AFTListSelectedNameDisplayText() & ")"
+                            .TextMatrix(0, 2) = "Pressure Rise" & vbCrLf & "(" & CMB_FlowPressureUnits.RENVEVIAListSelectedNameDisplayText() & ")"
                         ElseIf OPT_Type_FixedCompressionRatio.Checked Then
                             ' The compression ratio has no units, so no unit text is appended.
                             .TextMatrix(0, 2) = "Comp. Ratio"

@@ -538,7 +538,7 @@ Partial Friend Class Pump_Form
                 Select Case i
 
                     Case 0  ' first transient event
-                        .EventParameter(i) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
+                        .EventParameter(i) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
 
                         ' Event i is filled only when AbsoluteTime reaches i + 1. AbsoluteTime 0
                         ' fills neither event, apart from the first event's parameter set above, 1
@@ -556,7 +556,7 @@ Partial Friend Class Pump_Form
                                 .EventSecondLocation(i) = Junction_Mod.Pump.EventLocationEnum.NoLocation
                                 .EventSecondObject(i) = Junction_Mod.Pump.EventJunctionEnum.NoJunction
                             Else
-                                .EventOperator(i) = CMB_EventOperator_FirstEvent.AFTListSelectedValue
+                                .EventOperator(i) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
 
                                 ' An empty value box stores 0 with units "None", so a blank event
                                 ' value never fails conversion.
@@ -570,17 +570,17 @@ Partial Friend Class Pump_Form
 
                                 ' A combo with no selection (-1) leaves the pump's previous value
                                 ' in place.
-                                If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(i) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
-                                If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(i) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
-                                If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(i) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
-                                If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(i) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
+                                If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(i) = CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(i) = CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(i) = CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(i) = CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
                             End If
 
                         End If
 
                     Case 1 ' second transient event
                         If (i = 0 And .AbsoluteTime >= 1) Or (i = 1 And .AbsoluteTime >= 2) Then
-                            .EventParameter(i) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
+                            .EventParameter(i) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
 
                             If .EventParameter(i) = Junction_Mod.Pump.ParameterEnum.CostFunction Then
                                 .EventOperator(i) = CInteger(CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1), False)
@@ -590,7 +590,7 @@ Partial Friend Class Pump_Form
                                 .EventSecondLocation(i) = Junction_Mod.Pump.EventLocationEnum.NoLocation
                                 .EventSecondObject(i) = Junction_Mod.Pump.EventJunctionEnum.NoJunction
                             Else
-                                .EventOperator(i) = CMB_EventOperator_SecondEvent.AFTListSelectedValue
+                                .EventOperator(i) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
 
                                 If String.IsNullOrEmpty(TXT_EventValue_SecondEvent.Text) = False Then
                                     .EventValue(i) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
@@ -600,10 +600,10 @@ Partial Friend Class Pump_Form
                                     .EventValueUnits(i) = "None"
                                 End If
 
-                                If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(i) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
-                                If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(i) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
-                                If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(i) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
-                                If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(i) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
+                                If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(i) = CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(i) = CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(i) = CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
+                                If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(i) = CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
                             End If
 
                         End If

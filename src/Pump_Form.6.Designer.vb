@@ -290,7 +290,7 @@ Partial Class Pump_Form
 		Me.FRM_CloseVelocity.AFTLineColor = System.Drawing.Color.LightGray
 		Me.FRM_CloseVelocity.AFTText = "Check Valve at Discharge (No Backflow Allowed)"
 		Me.FRM_CloseVelocity.BackColor = System.Drawing.SystemColors.Control
-		Me.FRM_CloseVelocity.Controls.Add(Me.AftPanel1)
+		Me.FRM_CloseVelocity.Controls.Add(Me.RenveviaPanel1)
 		Me.FRM_CloseVelocity.Controls.Add(Me.LBL_CheckValveNotAvaiable)
 		Me.FRM_CloseVelocity.Controls.Add(Me.OPT_DeltaPressureType_Head)
 		Me.FRM_CloseVelocity.Controls.Add(Me.OPT_DeltaPressureType_Pressure)
@@ -306,20 +306,20 @@ Partial Class Pump_Form
 		Me.FRM_CloseVelocity.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.FRM_CloseVelocity.Size = New System.Drawing.Size(296, 114)
 		Me.FRM_CloseVelocity.TabIndex = 15
-		Me.AftPanel1.BackColor = System.Drawing.Color.Black
-		Me.AftPanel1.BorderColorDark = System.Drawing.Color.Empty
-		Me.AftPanel1.BorderColorLight = System.Drawing.Color.Black
-		Me.AftPanel1.Caption = ""
-		Me.AftPanel1.GradientAngle = 90.0!
-		Me.AftPanel1.GradientButtonHoverDark = System.Drawing.SystemColors.Control
-		Me.AftPanel1.GradientButtonHoverLight = System.Drawing.SystemColors.Control
-		Me.AftPanel1.GradientButtonNormalDark = System.Drawing.SystemColors.Control
-		Me.AftPanel1.GradientButtonNormalLight = System.Drawing.SystemColors.Control
-		Me.AftPanel1.Location = New System.Drawing.Point(9, 57)
-		Me.AftPanel1.Name = "AftPanel1"
-		Me.AftPanel1.Size = New System.Drawing.Size(277, 1)
-		Me.AftPanel1.TabIndex = 9
-		Me.AftPanel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+		Me.RenveviaPanel1.BackColor = System.Drawing.Color.Black
+		Me.RenveviaPanel1.BorderColorDark = System.Drawing.Color.Empty
+		Me.RenveviaPanel1.BorderColorLight = System.Drawing.Color.Black
+		Me.RenveviaPanel1.Caption = ""
+		Me.RenveviaPanel1.GradientAngle = 90.0!
+		Me.RenveviaPanel1.GradientButtonHoverDark = System.Drawing.SystemColors.Control
+		Me.RenveviaPanel1.GradientButtonHoverLight = System.Drawing.SystemColors.Control
+		Me.RenveviaPanel1.GradientButtonNormalDark = System.Drawing.SystemColors.Control
+		Me.RenveviaPanel1.GradientButtonNormalLight = System.Drawing.SystemColors.Control
+		Me.RenveviaPanel1.Location = New System.Drawing.Point(9, 57)
+		Me.RenveviaPanel1.Name = "AftPanel1"
+		Me.RenveviaPanel1.Size = New System.Drawing.Size(277, 1)
+		Me.RenveviaPanel1.TabIndex = 9
+		Me.RenveviaPanel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.LBL_CheckValveNotAvaiable.Location = New System.Drawing.Point(24, 22)
 		Me.LBL_CheckValveNotAvaiable.Name = "LBL_CheckValveNotAvaiable"
 		Me.LBL_CheckValveNotAvaiable.Size = New System.Drawing.Size(241, 15)

@@ -37,13 +37,13 @@ Partial Friend Class Pump_Form
             ParentText = .Text = "Parent Junction Data"
             ' The parent entry is recognised only when both its text and its list position (0)
             ' match.
-            If ParentText And .AFTListGetIndex(CMB_SameAs.SelectedItem.value) = 0 Then
-                OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+            If ParentText And .RENVEVIAListGetIndex(CMB_SameAs.SelectedItem.value) = 0 Then
+                OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
                 OtherJctTag = 0
                 CopyParentData = True
                 CopyOtherJct(OtherJctIndex, OtherJctTag, CopyParentData)
             Else
-                OtherJctIndex = CMB_SameAs.AFTListSelectedValue
+                OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
                 OtherJctTag = JctObj(OtherJctIndex).Number
                 ' Choosing the junction being edited copies nothing.
                 If OtherJctIndex = CurrentJctIndex Then

@@ -4,11 +4,11 @@ Partial Friend Class Pump_Form
     Inherits System.Windows.Forms.Form
     Implements iCommonJunctionForm, iSpecWinCurveData, iCommonJunctionTransientform
 
-    Public WithEvents CMB_PumpConfig_RPM As CodeBase.AFTComboBox
-    Public WithEvents CMB_PumpConfig_Impeller As CodeBase.AFTComboBox
+    Public WithEvents CMB_PumpConfig_RPM As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_PumpConfig_Impeller As CodeBase.RENVEVIAComboBox
     Public WithEvents FRM_Type As System.Windows.Forms.GroupBox
-    Public WithEvents TAB_Curve_PumpGraph As CodeBase.AFTTabPage
-    Public WithEvents TAB_Curve As CodeBase.AFTTab
+    Public WithEvents TAB_Curve_PumpGraph As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_Curve As CodeBase.RENVEVIATab
     Public WithEvents TXT_ImpellerTrim As System.Windows.Forms.TextBox
     Public WithEvents TXT_ImpellerRatio As System.Windows.Forms.TextBox
     Public WithEvents OPT_ImpellerRatio_ActualImpeller As System.Windows.Forms.RadioButton
@@ -17,8 +17,8 @@ Partial Friend Class Pump_Form
     Public WithEvents TXT_CloseVelocity As System.Windows.Forms.TextBox
     Public WithEvents TXT_DeltaPressure As System.Windows.Forms.TextBox
     Public WithEvents FRM_CloseVelocity As CodeBase.AFTCheckedGroupBox
-    Public WithEvents CMB_AccHead_PumpType As CodeBase.AFTComboBox
-    Public WithEvents CMB_AccHead_FluidType As CodeBase.AFTComboBox
+    Public WithEvents CMB_AccHead_PumpType As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_AccHead_FluidType As CodeBase.RENVEVIAComboBox
     Public WithEvents TXT_AccHead_SpeedRPM As System.Windows.Forms.TextBox
     Public WithEvents TXT_AccHead_K As System.Windows.Forms.TextBox
     Public WithEvents TXT_AccHead_C As System.Windows.Forms.TextBox
@@ -72,12 +72,12 @@ Partial Friend Class Pump_Form
                     If FRM_PDAccHead.AFTChecked Then
                         ' The C input applies only to the API 11L 1987 method and K only to a
                         ' liquid fluid. Otherwise each is greyed.
-                        If CMB_AccHead_PumpType.AFTListSelectedValue = PerformanceDeratingAccousticsMethod.API_11L_1987 Then
+                        If CMB_AccHead_PumpType.RENVEVIAListSelectedValue = PerformanceDeratingAccousticsMethod.API_11L_1987 Then
                             TXT_AccHead_C.BackColor = TmpHighlightColor
                         Else
                             TXT_AccHead_C.BackColor = System.Drawing.SystemColors.Control
                         End If
-                        If CMB_AccHead_FluidType.AFTListSelectedValue = SlurryFluidType.Liquid Then
+                        If CMB_AccHead_FluidType.RENVEVIAListSelectedValue = SlurryFluidType.Liquid Then
                             TXT_AccHead_K.BackColor = TmpHighlightColor
                         Else
                             TXT_AccHead_K.BackColor = System.Drawing.SystemColors.Control

@@ -147,11 +147,11 @@ Partial Friend Class Pump_Form
                     'PD pump
                     If .CalcPDAccHead Then
                         FRM_PDAccHead.AFTChecked = True
-                        CMB_AccHead_PumpType.AFTListSetSelectedItem(.PDAccHead_PumpType, True)
+                        CMB_AccHead_PumpType.RENVEVIAListSetSelectedItem(.PDAccHead_PumpType, True)
                         ' C and K are only shown for list entry 0 of their combos; other entries
                         ' leave the text boxes untouched.
                         If .PDAccHead_PumpType = 0 Then TXT_AccHead_C.Text = CStr(.PDAccHead_C)
-                        CMB_AccHead_FluidType.AFTListSetSelectedItem(.PDAccHead_FluidType, True)
+                        CMB_AccHead_FluidType.RENVEVIAListSetSelectedItem(.PDAccHead_FluidType, True)
                         If .PDAccHead_FluidType = 0 Then TXT_AccHead_K.Text = CStr(.PDAccHead_K)
                         TXT_AccHead_SpeedRPM.Text = CStr(.PDAccHead_SpeedRPM)
                     End If
@@ -428,27 +428,27 @@ Partial Friend Class Pump_Form
                 If EnableMisaVoFeatures Then
                     With CMB_PipingGroup
                         .BindStart()
-                        .AFTListAdd("(none)", 0)
+                        .RENVEVIAListAdd("(none)", 0)
                         For I = 1 To WkspGroups.NumGroups
                             If WkspGroups.Group(I).GroupType = Group_Cls.grouptypeEnum.grouptypeGeneral Then
                                 If FormJctObj.Number > 0 Then
                                     If WkspGroups.Group(I).IsJctInGroup(FormJctObj.Number) Then
-                                        .AFTListAdd(WkspGroups.Group(I).GroupName, I)
+                                        .RENVEVIAListAdd(WkspGroups.Group(I).GroupName, I)
                                     End If
                                 Else
-                                    .AFTListAdd(WkspGroups.Group(I).GroupName, I)
+                                    .RENVEVIAListAdd(WkspGroups.Group(I).GroupName, I)
                                 End If
                             End If
                         Next I
                         .BindEnd()
                     End With
                     If EmptyString(.PipingGroup) Then
-                        CMB_PipingGroup.AFTListSetSelectedItem(0, True)
+                        CMB_PipingGroup.RENVEVIAListSetSelectedItem(0, True)
                     Else
-                        CMB_PipingGroup.AFTListSetSelectedItem(.PipingGroup, True)
+                        CMB_PipingGroup.RENVEVIAListSetSelectedItem(.PipingGroup, True)
                         ' A stored group name that is not in the list falls back to "(none)".
                         If CMB_PipingGroup.SelectedIndex < 0 Then
-                            CMB_PipingGroup.AFTListSetSelectedItem(0, True)
+                            CMB_PipingGroup.RENVEVIAListSetSelectedItem(0, True)
                         End If
                     End If
                 Else
@@ -459,15 +459,15 @@ Partial Friend Class Pump_Form
                     Case GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodBarske
                         ' Each entry is found by its enum value through AFTListGetIndex, not by
                         ' position, so reordering the combo does not break the mapping.
-                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.AFTListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodBarske)
+                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodBarske)
                     Case GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodGodleskiEtAl
-                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.AFTListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodGodleskiEtAl)
+                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodGodleskiEtAl)
                     Case GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodReviewBased
-                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.AFTListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodReviewBased)
+                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodReviewBased)
                     Case GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodNotSpecified
-                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.AFTListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodNotSpecified)
+                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodNotSpecified)
                     Case GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodUserEntered
-                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.AFTListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodUserEntered)
+                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodUserEntered)
                 End Select
 
                 ' Impeller, efficiency and fines derating values are only loaded in settling
@@ -728,7 +728,7 @@ Partial Friend Class Pump_Form
 
                                 Else
 
-                                    Index = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(EventIdx))
+                                    Index = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(EventIdx))
                                     If Index >= 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = Index
                                     ' For the list entry at index 0, the operator field carries a
                                     ' condition ID. The ID is rebuilt as "M" plus three digits, so
@@ -737,7 +737,7 @@ Partial Friend Class Pump_Form
                                         CType(Me.FRM_EventTab_FirstEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(EventIdx), "000")
                                     End If
 
-                                    Index = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(EventIdx))
+                                    Index = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(EventIdx))
 
                                     Select Case .EventParameter(EventIdx)
                                         ' Alarm state and multi-condition parameters keep whatever
@@ -762,18 +762,18 @@ Partial Friend Class Pump_Form
                                     ' selected.
                                     If Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(EventIdx), False, False, False) Then TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(EventIdx))
 
-                                    Index = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(EventIdx))
+                                    Index = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(EventIdx))
                                     If Index >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = Index
 
-                                    Index = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(EventIdx))
+                                    Index = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(EventIdx))
                                     If Index >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = Index
 
 
-                                    Index = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(EventIdx))
+                                    Index = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(EventIdx))
                                     If Index >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = Index
 
 
-                                    Index = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(EventIdx))
+                                    Index = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(EventIdx))
                                     If Index >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = Index
 
                                 End If
@@ -790,12 +790,12 @@ Partial Friend Class Pump_Form
 
                                 Else
 
-                                    Index = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(EventIdx))
+                                    Index = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(EventIdx))
                                     If Index >= 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = Index
                                     If Index = 0 Then
                                         CType(Me.FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(EventIdx), "000")
                                     End If
-                                    Index = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(EventIdx))
+                                    Index = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(EventIdx))
                                     Select Case .EventParameter(EventIdx)
                                         Case Is = GlobalDeclarations.transeventparametersEnum.testransparamRelativeAlarmState, GlobalDeclarations.transeventparametersEnum.testransparamAbsAlarmState, GlobalDeclarations.transeventparametersEnum.testransparamMultiCondition
                                             'do not reset these ones
@@ -814,19 +814,19 @@ Partial Friend Class Pump_Form
 
                                     If Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(EventIdx), False, False, False) Then TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(EventIdx))
 
-                                    Index = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(EventIdx))
+                                    Index = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(EventIdx))
                                     If Index >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = Index
 
 
-                                    Index = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(EventIdx))
+                                    Index = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(EventIdx))
                                     If Index >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = Index
 
 
-                                    Index = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(EventIdx))
+                                    Index = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(EventIdx))
                                     If Index >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = Index
 
 
-                                    Index = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(EventIdx))
+                                    Index = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(EventIdx))
                                     If Index >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = Index
 
                                 End If

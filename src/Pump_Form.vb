@@ -125,9 +125,9 @@ Partial Friend Class Pump_Form
     Friend WithEvents LBL_Centrifugal As System.Windows.Forms.Label
     Friend WithEvents LBL_PD As System.Windows.Forms.Label
     Friend WithEvents FRM_FixedCondition As System.Windows.Forms.GroupBox
-    Friend WithEvents FRM_PDAccHead As CodeBase.RENVEVIACheckedGroupBox
+    Friend WithEvents FRM_PDAccHead As CodeBase.AFTCheckedGroupBox
     Friend WithEvents LBL_AccHead_C As System.Windows.Forms.Label
-    Friend WithEvents FRM_InterstageBleedFlow As CodeBase.RENVEVIACheckedGroupBox
+    Friend WithEvents FRM_InterstageBleedFlow As CodeBase.AFTCheckedGroupBox
     Friend WithEvents BTN_JumpToSuction As System.Windows.Forms.Button
     Friend WithEvents OPT_DownstreamJct As System.Windows.Forms.RadioButton
     Friend WithEvents BTN_JumpToDischarge As System.Windows.Forms.Button
@@ -201,7 +201,7 @@ Partial Friend Class Pump_Form
     Friend WithEvents CMB_FixedCond_NomFlowUnits As CodeBase.SelteVel
     Friend WithEvents FRM_PeriodicGraph As System.Windows.Forms.GroupBox
     Friend WithEvents GRA_Periodic As CodeBase.RENVEVIAGraph
-    Friend WithEvents TRK_4QOP As CodeBase.RENVEVIATrackBar
+    Friend WithEvents TRK_4QOP As CodeBase.AFTTrackBar
     Friend WithEvents TXT_4QOP_OP As System.Windows.Forms.TextBox
     Friend WithEvents BTN_Help_TransData As System.Windows.Forms.Button
     Friend WithEvents LBL_Status_ConsolData As System.Windows.Forms.Label
@@ -243,9 +243,9 @@ Partial Friend Class Pump_Form
     Friend WithEvents LBL_MaxAxis_Pump As System.Windows.Forms.Label
     Friend WithEvents LBL_MaxAxis_NPSHR As System.Windows.Forms.Label
     Friend WithEvents LBL_MaxAxis_Efficiency As System.Windows.Forms.Label
-    Friend WithEvents BTN_EditLossGrid As CodeBase.RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditTransGrid_FirstTransient As CodeBase.RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditTransGrid_SecondTransient As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditLossGrid As CodeBase.AFTButtonSplit
+    Friend WithEvents BTN_EditTransGrid_FirstTransient As CodeBase.AFTButtonSplit
+    Friend WithEvents BTN_EditTransGrid_SecondTransient As CodeBase.AFTButtonSplit
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_HydroModel_4Q_UserSelected As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_HydroModel_4Q_Automatic As System.Windows.Forms.RadioButton
@@ -257,7 +257,7 @@ Partial Friend Class Pump_Form
     Friend WithEvents LBL_PAT_TurbineSpeedRPM As System.Windows.Forms.Label
     Friend WithEvents LBL_PAT_TurbineSpeed As System.Windows.Forms.Label
     Friend WithEvents TXT_PAT_RatedTurbineSpeed As System.Windows.Forms.TextBox
-    Friend WithEvents RenveviaPanel1 As CodeBase.RENVEVIAPanel
+    Friend WithEvents RenveviaPanel1 As CodeBase.AFTPanel
     Friend WithEvents FRM_PDCompressorType As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_FixedFlowRate As System.Windows.Forms.RadioButton
     Friend WithEvents CMB_CylinderClearanceUnits As CodeBase.SelteVel

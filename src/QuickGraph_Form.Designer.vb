@@ -28,7 +28,7 @@ Partial Class QuickGraph_Form
         Me.BTN_Copy = New System.Windows.Forms.Button
         Me.BTN_CopyData = New System.Windows.Forms.Button
         Me.BTN_CustomGraph = New System.Windows.Forms.Button
-        Me.GRA_Curve = New CodeBase.AFTGraph
+        Me.GRA_Curve = New CodeBase.RENVEVIAGraph
         Me.LBL_Text_0 = New System.Windows.Forms.Label
         Me.LBL_Text_1 = New System.Windows.Forms.Label
         Me.LBL_Text_2 = New System.Windows.Forms.Label
@@ -37,8 +37,8 @@ Partial Class QuickGraph_Form
         Me.LBL_Text_5 = New System.Windows.Forms.Label
         Me.LBL_Text_6 = New System.Windows.Forms.Label
         Me.LBL_Text_7 = New System.Windows.Forms.Label
-        Me.TabControl1 = New CodeBase.AFTTab
-        Me.TabPage1 = New CodeBase.AFTTabPage
+        Me.TabControl1 = New CodeBase.RENVEVIATab
+        Me.TabPage1 = New CodeBase.RENVEVIATabPage
         CType(Me.GRA_Curve, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TabControl1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabControl1.SuspendLayout()
@@ -250,7 +250,7 @@ Partial Class QuickGraph_Form
     Friend WithEvents BTN_Copy As System.Windows.Forms.Button
     Friend WithEvents BTN_CopyData As System.Windows.Forms.Button
     Friend WithEvents BTN_CustomGraph As System.Windows.Forms.Button
-    Friend WithEvents GRA_Curve As CodeBase.AFTGraph
+    Friend WithEvents GRA_Curve As CodeBase.RENVEVIAGraph
     Friend WithEvents LBL_Text_0 As System.Windows.Forms.Label
     Friend WithEvents LBL_Text_1 As System.Windows.Forms.Label
     Friend WithEvents LBL_Text_2 As System.Windows.Forms.Label
@@ -259,6 +259,6 @@ Partial Class QuickGraph_Form
     Friend WithEvents LBL_Text_5 As System.Windows.Forms.Label
     Friend WithEvents LBL_Text_6 As System.Windows.Forms.Label
     Friend WithEvents LBL_Text_7 As System.Windows.Forms.Label
-    Friend WithEvents TabControl1 As CodeBase.AFTTab
-    Friend WithEvents TabPage1 As CodeBase.AFTTabPage
+    Friend WithEvents TabControl1 As CodeBase.RENVEVIATab
+    Friend WithEvents TabPage1 As CodeBase.RENVEVIATabPage
 End Class

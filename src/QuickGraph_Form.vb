@@ -80,8 +80,8 @@ Friend Class QuickGraph_Form
     ''' <remarks></remarks>
     Private Sub BTN_Copy_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles BTN_Copy.Click
         Dim ms As New System.IO.MemoryStream
-        Dim Graph As AFTGraph
-        Graph = CType(Me.TabControl1.SelectedTabPage.Controls(0), AFTGraph)
+        Dim Graph As RENVEVIAGraph
+        Graph = CType(Me.TabControl1.SelectedTabPage.Controls(0), RENVEVIAGraph)
         Graph.ExportToImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
         Dim bm As Bitmap = CType(System.Drawing.Image.FromStream(ms), Bitmap)
         Clipboard.SetImage(bm)
@@ -200,7 +200,7 @@ Friend Class QuickGraph_Form
             'Second parameter is the Y value.
             GraphSeries.Points.Add(ScatterSeriesPoint)
         Next
-        Dim CurveFit As AFTGraph = CType(TabControl1.SelectedTab.Controls(0), AFTGraph)
+        Dim CurveFit As RENVEVIAGraph = CType(TabControl1.SelectedTab.Controls(0), RENVEVIAGraph)
         With CurveFit
             .Series.Clear()
             .Series.Add(GraphSeries)

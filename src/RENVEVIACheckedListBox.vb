@@ -6,25 +6,25 @@
 Public Class RENVEVIACheckedListBox
 
   Inherits System.Windows.Forms.CheckedListBox
-  Implements RENVEVIAListControl
+  Implements AFTListControl
 
   Private mRENVEVIADefaultValue As Integer
   Private mRENVEVIADefaultNAme As String
 
-  Private mRENVEVIAList As New System.ComponentModel.BindingList(Of RENVEVIAListItem)
+  Private mRENVEVIAList As New System.ComponentModel.BindingList(Of AFTListItem)
   Private BindStarted As Boolean = False
 
   Public Sub New()
     MyBase.New()
     ' do nothing here
   End Sub
-  Public Sub BindEnd() Implements RENVEVIAListControl.BindEnd
+  Public Sub BindEnd() Implements AFTListControl.BindEnd
     Me.DataSource = mRENVEVIAList
   End Sub
-  Public Sub BindStart() Implements RENVEVIAListControl.BindStart
+  Public Sub BindStart() Implements AFTListControl.BindStart
     '   caution, lots of hidden code
     Me.DataSource = Nothing
-    mRENVEVIAList = New System.ComponentModel.BindingList(Of RENVEVIAListItem)
+    mRENVEVIAList = New System.ComponentModel.BindingList(Of AFTListItem)
     mRENVEVIAList.AllowNew = True
     mRENVEVIAList.AllowRemove = True
     mRENVEVIAList.RaiseListChangedEvents = True
@@ -41,13 +41,13 @@ Public Class RENVEVIACheckedListBox
 
     BindStart()
     For EnumIndex As Integer = 0 To enumNames.Length - 1
-      RENVEVIAList.Add(New RENVEVIAListItem(enumNames(EnumIndex), CType(enumValues.GetValue(EnumIndex), Integer)))
+      RENVEVIAList.Add(New AFTListItem(enumNames(EnumIndex), CType(enumValues.GetValue(EnumIndex), Integer)))
     Next
     BindEnd()
   End Sub
 
   <System.ComponentModel.Browsable(False)>
-  Friend ReadOnly Property RENVEVIAList() As System.ComponentModel.BindingList(Of RENVEVIAListItem)
+  Friend ReadOnly Property RENVEVIAList() As System.ComponentModel.BindingList(Of AFTListItem)
     Get
       If BindStarted = False Then
         System.Diagnostics.Debugger.Break()
@@ -57,17 +57,17 @@ Public Class RENVEVIACheckedListBox
   End Property
 
   Public Sub RENVEVIAListAdd(Name As String, value As Integer)
-    RENVEVIAList.Add(New RENVEVIAListItem(Name, value))
+    RENVEVIAList.Add(New AFTListItem(Name, value))
   End Sub
   Public Sub RENVEVIAListInsert(LineNum As Integer, Name As String, value As Integer)
-    RENVEVIAList.Insert(LineNum, New RENVEVIAListItem(Name, value))
+    RENVEVIAList.Insert(LineNum, New AFTListItem(Name, value))
   End Sub
 
 
   Public Function RENVEVIAListGetIndex(value As Integer) As Integer
     Dim i As Integer
     For i = 0 To Me.Items.Count - 1
-      If CType(Me.Items(i), RENVEVIAListItem).Value = value Then
+      If CType(Me.Items(i), AFTListItem).Value = value Then
         Return i
       End If
     Next
@@ -76,7 +76,7 @@ Public Class RENVEVIACheckedListBox
   Public Function RENVEVIAListGetIndex(name As String) As Integer
     Dim i As Integer
     For i = 0 To Me.Items.Count - 1
-      If CType(Me.Items(i), RENVEVIAListItem).Name = name Then
+      If CType(Me.Items(i), AFTListItem).Name = name Then
         Return i
       End If
     Next
@@ -85,8 +85,8 @@ Public Class RENVEVIACheckedListBox
   Public Function RENVEVIAListGetValue(name As String) As Integer
     Dim i As Integer
     For i = 0 To Me.Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(CType(Me.Items(i), RENVEVIAListItem).Name).Trim() = CommonStrings.ToUpperRENVEVIA(name).Trim Then
-        Return CType(Me.Items(i), RENVEVIAListItem).Value
+      If CommonStrings.ToUpperAFT(CType(Me.Items(i), AFTListItem).Name).Trim() = CommonStrings.ToUpperAFT(name).Trim Then
+        Return CType(Me.Items(i), AFTListItem).Value
       End If
     Next
     Return -1
@@ -102,7 +102,7 @@ Public Class RENVEVIACheckedListBox
 
     Dim i As Integer
     For i = 0 To Me.Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(name).Trim() = CommonStrings.ToUpperRENVEVIA(CType(Me.Items(i), RENVEVIAListItem).Name).Trim Then
+      If CommonStrings.ToUpperAFT(name).Trim() = CommonStrings.ToUpperAFT(CType(Me.Items(i), AFTListItem).Name).Trim Then
         CType(Me, System.Windows.Forms.ListBox).SelectedItem = Me.Items.Item(i)
         Exit For
       Else
@@ -118,7 +118,7 @@ Public Class RENVEVIACheckedListBox
 
     Dim i As Integer
     For i = 0 To Me.Items.Count - 1
-      If value = CType(Me.Items(i), RENVEVIAListItem).Value Then
+      If value = CType(Me.Items(i), AFTListItem).Value Then
         CType(Me, System.Windows.Forms.ListBox).SelectedItem = Me.Items.Item(i)
         Exit For
       Else
@@ -137,7 +137,7 @@ Public Class RENVEVIACheckedListBox
 
     Dim i As Integer
     For i = 0 To Me.Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(name).Trim() = CommonStrings.ToUpperRENVEVIA(CType(Me.Items(i), RENVEVIAListItem).Name).Trim Then
+      If CommonStrings.ToUpperAFT(name).Trim() = CommonStrings.ToUpperAFT(CType(Me.Items(i), AFTListItem).Name).Trim Then
         CType(Me, System.Windows.Forms.CheckedListBox).SetItemChecked(i, True)
         Exit For
       End If
@@ -149,7 +149,7 @@ Public Class RENVEVIACheckedListBox
 
     Dim i As Integer
     For i = 0 To Me.Items.Count - 1
-      If value = CType(Me.Items(i), RENVEVIAListItem).Value Then
+      If value = CType(Me.Items(i), AFTListItem).Value Then
         CType(Me, System.Windows.Forms.CheckedListBox).SetItemChecked(i, True)
         Exit For
       End If
@@ -158,7 +158,7 @@ Public Class RENVEVIACheckedListBox
   Public Function RENVEVIAListItemDataIsSelected(ByRef Item1 As Integer) As Boolean
     Dim i As Integer
     For i = 0 To Me.SelectedItems.Count - 1
-      If CType(Me.SelectedItems(i), RENVEVIAListItem).Value = Item1 Then
+      If CType(Me.SelectedItems(i), AFTListItem).Value = Item1 Then
         Return True
       End If
     Next
@@ -167,7 +167,7 @@ Public Class RENVEVIACheckedListBox
 
   Public Function RENVEVIAListItemDataIsChecked(ByRef Item1 As Integer) As Boolean
     For Each item In CheckedItems
-      Dim Listitem As RENVEVIAListItem = CType(item, RENVEVIAListItem)
+      Dim Listitem As AFTListItem = CType(item, AFTListItem)
       If Listitem.Value = Item1 Then
         Return True
       End If
@@ -177,7 +177,7 @@ Public Class RENVEVIACheckedListBox
   Public Function RENVEVIAListItemDataIsChecked(ByRef ItemText As String) As Boolean
 
     For Each item In CheckedItems
-      Dim ListItem As RENVEVIAListItem = CType(item, RENVEVIAListItem)
+      Dim ListItem As AFTListItem = CType(item, AFTListItem)
       ' Compares ItemText with the entry's ToString, not with its Name property, and without
       ' ignoring case or spaces.
       If ListItem.ToString = ItemText Then
@@ -194,7 +194,7 @@ Public Class RENVEVIACheckedListBox
       If CType(Me, System.Windows.Forms.CheckedListBox).SelectedIndex = -1 Then
         Return ""
       Else
-        Return CType(Me.SelectedItem, RENVEVIAListItem).Name.Trim
+        Return CType(Me.SelectedItem, AFTListItem).Name.Trim
       End If
     Catch ex As Exception
       Return ""
@@ -208,7 +208,7 @@ Public Class RENVEVIACheckedListBox
       If CType(Me, System.Windows.Forms.CheckedListBox).SelectedIndex = -1 Then
         Return 0
       Else
-        Return CType(Me.SelectedItem, RENVEVIAListItem).Value
+        Return CType(Me.SelectedItem, AFTListItem).Value
       End If
     Catch ex As Exception
       Return 0
@@ -249,7 +249,7 @@ Public Class RENVEVIACheckedListBox
   Public Function RENVEVIAListChangeNameText(ItemIndex As Integer, NewNameString As String) As Boolean
     Try
       If ItemIndex >= 0 And ItemIndex <= Me.Items.Count - 1 Then
-        CType(Me.Items(ItemIndex), RENVEVIAListItem).Name = NewNameString
+        CType(Me.Items(ItemIndex), AFTListItem).Name = NewNameString
         ' Setting Name alone raises no list change, so ResetItem makes the control redraw that
         ' entry. The Items index must match the list index, which holds while the list is bound.
         RENVEVIAList.ResetItem(ItemIndex)

@@ -6,27 +6,27 @@
 Public Class RENVEVIAComboBox
 
   Inherits System.Windows.Forms.ComboBox
-  Implements RENVEVIAListControl
+  Implements AFTListControl
 
   Private mRENVEVIADefaultValue As Integer
   Private mRENVEVIADefaultNAme As String
 
-  Private mRENVEVIAList As New System.ComponentModel.BindingList(Of RENVEVIAListItem)
+  Private mRENVEVIAList As New System.ComponentModel.BindingList(Of AFTListItem)
   Private BindStarted As Boolean = False
 
   Public Sub New()
     MyBase.New()
     ' do nothing here
   End Sub
-  Public Sub BindEnd() Implements RENVEVIAListControl.BindEnd
+  Public Sub BindEnd() Implements AFTListControl.BindEnd
     Me.DataSource = mRENVEVIAList
   End Sub
-  Public Sub BindStart() Implements RENVEVIAListControl.BindStart
+  Public Sub BindStart() Implements AFTListControl.BindStart
     '   caution, lots of hidden code
     Me.DataSource = Nothing
     ' Every BindStart throws away the previous list and its entries. The control is detached
     ' first, so it never shows the old list while the new one fills.
-    mRENVEVIAList = New System.ComponentModel.BindingList(Of RENVEVIAListItem)
+    mRENVEVIAList = New System.ComponentModel.BindingList(Of AFTListItem)
     mRENVEVIAList.AllowNew = True
     mRENVEVIAList.AllowRemove = True
     mRENVEVIAList.RaiseListChangedEvents = True
@@ -48,13 +48,13 @@ Public Class RENVEVIAComboBox
     For EnumIndex As Integer = 0 To enumNames.Length - 1
       ' GetNames and GetValues both return members in the order of their underlying values, so
       ' the same index pairs each name with its own value. Each value must fit in an Integer.
-      RENVEVIAList.Add(New RENVEVIAListItem(enumNames(EnumIndex), CType(enumValues.GetValue(EnumIndex), Integer)))
+      RENVEVIAList.Add(New AFTListItem(enumNames(EnumIndex), CType(enumValues.GetValue(EnumIndex), Integer)))
     Next
     BindEnd()
   End Sub
 
   <System.ComponentModel.Browsable(False)>
-  Friend ReadOnly Property RENVEVIAList() As System.ComponentModel.BindingList(Of RENVEVIAListItem)
+  Friend ReadOnly Property RENVEVIAList() As System.ComponentModel.BindingList(Of AFTListItem)
     Get
       If BindStarted = False Then
         ' Stops an attached debugger when the list is used before BindStart. The list is still
@@ -66,10 +66,10 @@ Public Class RENVEVIAComboBox
   End Property
 
   Public Sub RENVEVIAListAdd(Name As String, value As Integer)
-    RENVEVIAList.Add(New RENVEVIAListItem(Name, value))
+    RENVEVIAList.Add(New AFTListItem(Name, value))
   End Sub
   Public Sub RENVEVIAListInsert(LineNum As Integer, Name As String, value As Integer)
-    RENVEVIAList.Insert(LineNum, New RENVEVIAListItem(Name, value))
+    RENVEVIAList.Insert(LineNum, New AFTListItem(Name, value))
   End Sub
 
 
@@ -78,7 +78,7 @@ Public Class RENVEVIAComboBox
     For i = 0 To Items.Count - 1
       ' Exact match, and with duplicate values the first entry wins. Every item must be an
       ' RENVEVIAListItem or the cast throws.
-      If CType(Items(i), RENVEVIAListItem).Value = value Then
+      If CType(Items(i), AFTListItem).Value = value Then
         Return i
       End If
     Next
@@ -87,7 +87,7 @@ Public Class RENVEVIAComboBox
   Public Function RENVEVIAListGetIndex(name As String) As Integer
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CType(Items(i), RENVEVIAListItem).Name = name Then
+      If CType(Items(i), AFTListItem).Name = name Then
         Return i
       End If
     Next
@@ -98,8 +98,8 @@ Public Class RENVEVIAComboBox
     For i = 0 To Items.Count - 1
       ' Case and surrounding spaces are ignored here, unlike RENVEVIAListGetIndex. A result of -1
       ' can mean no match or an entry whose value is -1.
-      If CommonStrings.ToUpperRENVEVIA(CType(Items(i), RENVEVIAListItem).Name).Trim() = CommonStrings.ToUpperRENVEVIA(name).Trim Then
-        Return CType(Items(i), RENVEVIAListItem).Value
+      If CommonStrings.ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim() = CommonStrings.ToUpperAFT(name).Trim Then
+        Return CType(Items(i), AFTListItem).Value
       End If
     Next
     Return -1
@@ -111,7 +111,7 @@ Public Class RENVEVIAComboBox
 
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(name).Trim() = CommonStrings.ToUpperRENVEVIA(CType(Items(i), RENVEVIAListItem).Name).Trim Then
+      If CommonStrings.ToUpperAFT(name).Trim() = CommonStrings.ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim Then
         Me.SelectedItem = Items(i)
         Exit Sub
       End If
@@ -128,7 +128,7 @@ Public Class RENVEVIAComboBox
 
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If value = CType(Items(i), RENVEVIAListItem).Value Then
+      If value = CType(Items(i), AFTListItem).Value Then
         Me.SelectedItem = Items(i)
         Exit Sub
       End If
@@ -148,7 +148,7 @@ Public Class RENVEVIAComboBox
       If CType(Me, System.Windows.Forms.ComboBox).SelectedIndex < 0 Then
         Return ""
       Else
-        Return CType(Me.SelectedItem, RENVEVIAListItem).Name.Trim
+        Return CType(Me.SelectedItem, AFTListItem).Name.Trim
       End If
     Catch ex As Exception
       Return ""
@@ -162,7 +162,7 @@ Public Class RENVEVIAComboBox
       If CType(Me, System.Windows.Forms.ComboBox).SelectedIndex < 0 Then
         Return -1
       Else
-        Return CType(Me.SelectedItem, RENVEVIAListItem).Value
+        Return CType(Me.SelectedItem, AFTListItem).Value
       End If
     Catch ex As Exception
       Return -1

@@ -12,7 +12,7 @@ Public Class RENVEVIAToolstripRendererOffice2003Silver
 	Public Sub New()
 		' The base ColorTable property is read-only, so the table can only be supplied through
 		' this constructor. The renderer reads every colour from it.
-		MyBase.New(New RENVEVIAColorTableOffce2003Silver())
+		MyBase.New(New AFTColorTableOffce2003Silver())
 	End Sub
 End Class
 

@@ -8,7 +8,7 @@ Imports EGIS.ShapeFileLib
 Imports System.Drawing.Design
 
 
-Partial Module RENVEVIAGraphFunctions
+Partial Module AFTGraphFunctions
 
     'Track DesignAlerts to avoid adding the same design alert as 2 series.  Dim is at this level.
     ''' <summary>
@@ -18,12 +18,12 @@ Partial Module RENVEVIAGraphFunctions
     ''' skipped, so a name added by an earlier call is not plotted again until the caller resets the
     ''' list.
     ''' </summary>
-    Public Function BuildAllDesignAlertSeriesForParam(ByVal Instruction As RENVEVIAGraphInstruction_Standard,
-                                                ByVal ParamInfo As RENVEVIAGraphParameterInfo,
+    Public Function BuildAllDesignAlertSeriesForParam(ByVal Instruction As AFTGraphInstruction_Standard,
+                                                ByVal ParamInfo As AFTGraphParameterInfo,
                                                 ByVal XValues As List(Of Single), ByVal YAxisNum As Integer,
-                                                Optional ByVal GroupName As String = "") As List(Of RENVEVIASeries)
+                                                Optional ByVal GroupName As String = "") As List(Of AFTSeries)
 
-        Dim NewSeries As New List(Of RENVEVIASeries)
+        Dim NewSeries As New List(Of AFTSeries)
         Dim UseJunctions As Boolean = (Instruction.GraphType = GraphTypeEnum.TransientJct)
         Dim ComponentIndices As List(Of Integer)
         Dim Unit_Multiplier As Single
@@ -234,7 +234,7 @@ Partial Module RENVEVIAGraphFunctions
 
                     ' A group name, when given, is appended so that the same alert drawn for
                     ' different groups gets a distinct series name.
-                    NewSeries.Add(New RENVEVIASeries(CompleteDAName & If(GroupName = "", "", " - " & GroupName), XValues, Vals, ParamInfo, Instruction.GraphType, YAxisNum) With {.IsDesignAlertSeries = True})
+                    NewSeries.Add(New AFTSeries(CompleteDAName & If(GroupName = "", "", " - " & GroupName), XValues, Vals, ParamInfo, Instruction.GraphType, YAxisNum) With {.IsDesignAlertSeries = True})
                     DesignAlertNamePlotted.Add(CompleteDAName)
                 Next
             End If
@@ -249,7 +249,7 @@ Partial Module RENVEVIAGraphFunctions
     ''' table. XTSObjType must be one of the six types listed, because Param is read after the
     ''' Select with no other case.
     ''' </summary>
-    Private Function IsDAParamPressure(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal isJct As Boolean, ByVal ParamID As Integer, ByVal XTSObjType As ComponentData.objtypesEnum) As Boolean
+    Private Function IsDAParamPressure(ByVal Instruction As AFTGraphInstruction_Standard, ByVal isJct As Boolean, ByVal ParamID As Integer, ByVal XTSObjType As ComponentData.objtypesEnum) As Boolean
         If FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeTransientWH Then
             If isJct Then
                 Select Case ParamID
@@ -298,13 +298,13 @@ Partial Module RENVEVIAGraphFunctions
     ''' Builds one series per listed station of each pipe for one scenario. X is time and Y is the
     ''' converted parameter value.
     ''' </summary>
-    Public Function BuildAllTransientPipeSeriesForScenario(ByVal Instruction As RENVEVIAGraphInstruction_Standard,
-                                                ByVal ParamInfo As RENVEVIAGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of RENVEVIASeries)
+    Public Function BuildAllTransientPipeSeriesForScenario(ByVal Instruction As AFTGraphInstruction_Standard,
+                                                ByVal ParamInfo As AFTGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of AFTSeries)
 
-        Dim NewSeries As New List(Of RENVEVIASeries)
+        Dim NewSeries As New List(Of AFTSeries)
         'This routine called for both the parameter value graph and profile graphs
 
-        Dim Times As RENVEVIAGraphInstruction_Standard.TimeRangeInfo
+        Dim Times As AFTGraphInstruction_Standard.TimeRangeInfo
         Dim StartSecondIndex As Integer
         Dim StopSecondIndex As Integer
         Dim StartSeconds As Single
@@ -451,7 +451,7 @@ Partial Module RENVEVIAGraphFunctions
                     'May not include 0 if decimation is too large.
                     SeriesLabel = SeriesLabel & " (" & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Inlet", "", "", "", "", "", "") & ")"
                 End If
-                Dim NewSeries1 As New RENVEVIASeries(SeriesLabel, XValues, YValues, ParamInfo, Instruction.GraphType, YAxisNum)
+                Dim NewSeries1 As New AFTSeries(SeriesLabel, XValues, YValues, ParamInfo, Instruction.GraphType, YAxisNum)
                 NewSeries.Add(NewSeries1)
             Next
         Next
@@ -462,11 +462,11 @@ Partial Module RENVEVIAGraphFunctions
     ''' Builds one series per junction in JctIndices for one scenario, with time on X. The
     ''' decimation and unit handling follow the pipe version above.
     ''' </summary>
-    Public Function BuildAllTransientJunctionSeriesForScenario(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal ParamInfo As RENVEVIAGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of RENVEVIASeries)
-        Dim NewSeries As New List(Of RENVEVIASeries)
+    Public Function BuildAllTransientJunctionSeriesForScenario(ByVal Instruction As AFTGraphInstruction_Standard, ByVal ParamInfo As AFTGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of AFTSeries)
+        Dim NewSeries As New List(Of AFTSeries)
         'This routine called for both the parameter value graph and profile graphs
 
-        Dim TimeRange As RENVEVIAGraphInstruction_Standard.TimeRangeInfo
+        Dim TimeRange As AFTGraphInstruction_Standard.TimeRangeInfo
         Dim StartSecondIndex As Integer
         Dim StopSecondIndex As Integer
         Dim StartSeconds As Single
@@ -589,7 +589,7 @@ Partial Module RENVEVIAGraphFunctions
 
             ' The junction label comes from NumberAndName, so the series shows both the junction's
             ' number and its name.
-            Dim NewSeries1 As New RENVEVIASeries(SeriesLabel & ParamInfo.ParameterName & " - " & JctObj(ulPW).NumberAndName(True, 1, True), XValues, YValues, ParamInfo, Instruction.GraphType, YAxisNum)
+            Dim NewSeries1 As New AFTSeries(SeriesLabel & ParamInfo.ParameterName & " - " & JctObj(ulPW).NumberAndName(True, 1, True), XValues, YValues, ParamInfo, Instruction.GraphType, YAxisNum)
             NewSeries.Add(NewSeries1)
 
         Next

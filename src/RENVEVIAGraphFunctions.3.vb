@@ -7,12 +7,12 @@ Imports DevExpress.XtraSpreadsheet.Services.Implementation
 Imports DevExpress.XtraVerticalGrid
 Imports EGIS.ShapeFileLib
 
-Partial Module RENVEVIAGraphFunctions
+Partial Module AFTGraphFunctions
 
-    Function BuildAllTransientXTSSeriesForScenario(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal ParamInfo As RENVEVIAGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of RENVEVIASeries)
-        Dim NewSeriesList As New List(Of RENVEVIASeries)
+    Function BuildAllTransientXTSSeriesForScenario(ByVal Instruction As AFTGraphInstruction_Standard, ByVal ParamInfo As AFTGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of AFTSeries)
+        Dim NewSeriesList As New List(Of AFTSeries)
 
-        Dim TimeRangeInfo As RENVEVIAGraphInstruction_Standard.TimeRangeInfo = Instruction.TimeStepRangeByScenario.Item(ScenarioIndex)
+        Dim TimeRangeInfo As AFTGraphInstruction_Standard.TimeRangeInfo = Instruction.TimeStepRangeByScenario.Item(ScenarioIndex)
         Dim StartTimeStep As Integer = TimeRangeInfo.StartTimeSecondsByTimeStep.Key
         Dim StopTimeStep As Integer = TimeRangeInfo.StopTimeSecondsByTimeStep.Key
         Dim StartTimeSeconds As Single = TimeRangeInfo.StartTimeSecondsByTimeStep.Value
@@ -200,7 +200,7 @@ Partial Module RENVEVIAGraphFunctions
                 " - " & LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Junction", "", "", "", "", "", "") & " " & TransPipeNo & If(GetJctTypeFromName(JctObj(TransIndex).Name) = 0, " " & AddParen(JctObj(TransIndex).Name, False), ""),
                 " - " & LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Pipe", "", "", "", "", "", "") & " " & TransPipeNo & If(PipeObj(TransIndex).Name <> "Pipe", " " & AddParen(PipeObj(TransIndex).Name, False), ""))
 
-            Dim NewSeries As New RENVEVIASeries(SeriesName, LocalX, LocalY, ParamInfo, Instruction.GraphType, YAxisNum)
+            Dim NewSeries As New AFTSeries(SeriesName, LocalX, LocalY, ParamInfo, Instruction.GraphType, YAxisNum)
             NewSeriesList.Add(NewSeries)
         Next
 
@@ -208,30 +208,30 @@ Partial Module RENVEVIAGraphFunctions
 
     End Function
 
-    Friend Function BuildProfileSeriesForScenarioAtTimeStep(ByVal RENVEVIAGraph As RENVEVIAAnimatedGraphData, ByVal ScenarioIndex As Integer, ByVal TimeStep As Integer, ByVal OpenFile As Boolean) As List(Of RENVEVIASeries)
+    Friend Function BuildProfileSeriesForScenarioAtTimeStep(ByVal RENVEVIAGraph As RENVEVIAAnimatedGraphData, ByVal ScenarioIndex As Integer, ByVal TimeStep As Integer, ByVal OpenFile As Boolean) As List(Of AFTSeries)
         ' Other output files are closed before the transient file is opened for this scenario.
         If OpenFile OrElse Not TransOutFile.FileIsOpen Then
             Call CloseMSOutputFiles()
             TransOutFile.OpenFile(False, ScenarioIndex, False, False)
         End If
 
-        Dim Instruction As RENVEVIAGraphInstruction_Standard = CType(RENVEVIAGraph.GraphInstruction, RENVEVIAGraphInstruction_Standard)
-        Dim ParamInfo As RENVEVIAGraphParameterInfo = RENVEVIAGraph.ParameterInfo
+        Dim Instruction As AFTGraphInstruction_Standard = CType(RENVEVIAGraph.GraphInstruction, AFTGraphInstruction_Standard)
+        Dim ParamInfo As AFTGraphParameterInfo = RENVEVIAGraph.ParameterInfo
         ' Ensures an entry exists for this step. The series built here are returned, not stored in
         ' it.
         If Not RENVEVIAGraph.SeriesByTimestep.ContainsKey(TimeStep) Then
-            RENVEVIAGraph.SeriesByTimestep.Add(TimeStep, New List(Of RENVEVIASeries))
+            RENVEVIAGraph.SeriesByTimestep.Add(TimeStep, New List(Of AFTSeries))
         End If
 
         UpdateParameterSpecificFieldsAtTimeStep(ParamInfo, TimeStep)
 
-        Dim NewSeriesList As New List(Of RENVEVIASeries)
+        Dim NewSeriesList As New List(Of AFTSeries)
         For Each FlowPathGroupName As String In Instruction.ProfilePlotFlowPathByGroupName.Keys
             ' The primary parameter goes on axis 1. Scenario text is added only when more than one
             ' scenario has a time range.
             NewSeriesList.AddRange(BuildAllProfileSeriesForScenario(Instruction, ParamInfo, ScenarioIndex, 1, (Instruction.TimeStepRangeByScenario.Keys.Count > 1), FlowPathGroupName, TimeStep))
         Next
-        For Each Linkedparam As RENVEVIAGraphParameterInfo In ParamInfo.LinkedParameters
+        For Each Linkedparam As AFTGraphParameterInfo In ParamInfo.LinkedParameters
             For Each FlowPathGroupName As String In Instruction.ProfilePlotFlowPathByGroupName.Keys
                 ' A linked parameter shares axis 1 when CombineAxes allows it, otherwise it uses
                 ' axis 2.
@@ -239,7 +239,7 @@ Partial Module RENVEVIAGraphFunctions
                 NewSeriesList.AddRange(BuildAllProfileSeriesForScenario(Instruction, Linkedparam, ScenarioIndex, YAxisNum, (Instruction.TimeStepRangeByScenario.Keys.Count > 1), FlowPathGroupName, TimeStep))
             Next
         Next
-        For Each NewSeries As RENVEVIASeries In NewSeriesList
+        For Each NewSeries As AFTSeries In NewSeriesList
             NewSeries.ScenarioIndex = ScenarioIndex
         Next
 
@@ -251,7 +251,7 @@ Partial Module RENVEVIAGraphFunctions
         Return NewSeriesList
     End Function
 
-    Private Sub UpdateParameterSpecificFieldsAtTimeStep(ByVal ProfileParameterInfo As RENVEVIAGraphParameterInfo, ByVal TimeStep As Integer)
+    Private Sub UpdateParameterSpecificFieldsAtTimeStep(ByVal ProfileParameterInfo As AFTGraphParameterInfo, ByVal TimeStep As Integer)
 
         Select Case ProfileParameterInfo.ParameterID
             Case 54 To 57

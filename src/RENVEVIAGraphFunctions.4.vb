@@ -1,24 +1,23 @@
 #If _MyType <> "Empty" Then
 
 
-Partial Module RENVEVIAGraphFunctions
+Partial Module AFTGraphFunctions
 
     'Profile Plots
-    Private JunctionLabels As Hashtable
     ''' <summary>
     ''' Builds the profile series for one scenario along the group's flow path. TimeStep -1 gives
     ''' max, min and steady-state series; any other step gives one animation series. AddScenarioText
     ''' also selects output-file data over model data and prefixes the scenario name.
     ''' </summary>
-    Public Function BuildAllProfileSeriesForScenario(Instruction As RENVEVIAGraphInstruction_Standard, _
-                                                     ParamInfo As RENVEVIAGraphParameterInfo, _
+    Public Function BuildAllProfileSeriesForScenario(Instruction As AFTGraphInstruction_Standard, _
+                                                     ParamInfo As AFTGraphParameterInfo, _
                                                      ScenarioIndex As Integer, _
                                                      YAxisNum As Integer, _
                                                      AddScenarioText As Boolean, _
                                                      GroupName As String, _
-                                                     Optional TimeStep As Integer = -1) As List(Of RENVEVIASeries)
+                                                     Optional TimeStep As Integer = -1) As List(Of AFTSeries)
 
-        Dim ReturnSeries As New List(Of RENVEVIASeries)
+        Dim ReturnSeries As New List(Of AFTSeries)
         Dim [handles] As Dictionary(Of paramValEnum, ProfileSeriesRawData) = Nothing
         Dim labelPosition As Single
         Dim Param_Factor As Single = 1.0
@@ -38,7 +37,7 @@ Partial Module RENVEVIAGraphFunctions
             UpdateParameterSpecificFieldsAtTimeStep(ParamInfo, 0)
             [handles].Add(paramValEnum.paramValSteadyState, New ProfileSeriesRawData)
         Else  'animation
-            If (Instruction.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.Output) Then
+            If (Instruction.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.Output) Then
                 [handles].Add(paramValEnum.paramValAnimateOutfile, New ProfileSeriesRawData)
             Else
                 [handles].Add(paramValEnum.paramValAnimateSolver, New ProfileSeriesRawData)
@@ -425,7 +424,7 @@ Partial Module RENVEVIAGraphFunctions
         ' steady-state series is left out entirely unless it is shown or the steady-state case
         ' applies.
         If TimeStep = -1 Then
-            Dim MaxSeries As New RENVEVIASeries(scenarioName & "Max " & ParamInfo.ParameterName & groupNameText, _
+            Dim MaxSeries As New AFTSeries(scenarioName & "Max " & ParamInfo.ParameterName & groupNameText, _
                  [handles].Item(paramValEnum.paramValMax).XData, _
                  [handles].Item(paramValEnum.paramValMax).YData, _
                  ParamInfo, _
@@ -434,7 +433,7 @@ Partial Module RENVEVIAGraphFunctions
             If Not ParamInfo.ShowMax Then MaxSeries.PlotSeries = False
             ReturnSeries.Add(MaxSeries)
 
-            Dim MinSeries As New RENVEVIASeries(scenarioName & "Min " & ParamInfo.ParameterName & groupNameText, _
+            Dim MinSeries As New AFTSeries(scenarioName & "Min " & ParamInfo.ParameterName & groupNameText, _
                  [handles].Item(paramValEnum.paramValMin).XData, _
                  [handles].Item(paramValEnum.paramValMin).YData, _
                  ParamInfo, _
@@ -446,26 +445,26 @@ Partial Module RENVEVIAGraphFunctions
             Dim SteadyStateParam As Boolean = (GetAppNumber() = 1 Or GetAppNumber() = 6) And FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady
             Dim SSToggle As Boolean = False
             If (ParamInfo.ShowSteadyState OrElse SteadyStateParam) Then
-                If Not SSToggle OrElse Instruction.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.None Then
+                If Not SSToggle OrElse Instruction.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.None Then
                     ' The localized "Steady-State " prefix is added only when SteadyStateParam is
                     ' false.
-                    Dim SSSeries As New RENVEVIASeries(scenarioName & If(SteadyStateParam = False And SSToggle = False, LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Steady-State", "", "", "", "", "", "") & " ", "") & ParamInfo.ParameterName & groupNameText, [handles].Item(paramValEnum.paramValSteadyState).XData, [handles].Item(paramValEnum.paramValSteadyState).YData, ParamInfo, GraphTypeEnum.Profile, YAxisNum)
+                    Dim SSSeries As New AFTSeries(scenarioName & If(SteadyStateParam = False And SSToggle = False, LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Steady-State", "", "", "", "", "", "") & " ", "") & ParamInfo.ParameterName & groupNameText, [handles].Item(paramValEnum.paramValSteadyState).XData, [handles].Item(paramValEnum.paramValSteadyState).YData, ParamInfo, GraphTypeEnum.Profile, YAxisNum)
                     ReturnSeries.Add(SSSeries)
                 End If
             End If
         Else
             ' Only Output and Solver modes produce a series, so any other mode returns an empty
             ' list.
-            If Instruction.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.Output Then
-                Dim AnimOutSeries As New RENVEVIASeries(scenarioName & ParamInfo.ParameterName & groupNameText, _
+            If Instruction.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.Output Then
+                Dim AnimOutSeries As New AFTSeries(scenarioName & ParamInfo.ParameterName & groupNameText, _
                         [handles].Item(paramValEnum.paramValAnimateOutfile).XData, _
                         [handles].Item(paramValEnum.paramValAnimateOutfile).YData, _
                         ParamInfo, _
                         GraphTypeEnum.Profile, _
                         YAxisNum)
                 ReturnSeries.Add(AnimOutSeries)
-            ElseIf Instruction.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.Solver Then
-                Dim AnimSolSeries As New RENVEVIASeries(scenarioName & ParamInfo.ParameterName & groupNameText, _
+            ElseIf Instruction.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.Solver Then
+                Dim AnimSolSeries As New AFTSeries(scenarioName & ParamInfo.ParameterName & groupNameText, _
                              [handles].Item(paramValEnum.paramValAnimateSolver).XData, _
                              [handles].Item(paramValEnum.paramValAnimateSolver).YData, _
                              ParamInfo, _

@@ -7,7 +7,7 @@ Imports DevExpress.XtraCharts
 Imports DevExpress.XtraCharts.Native
 Imports EGIS.ShapeFileLib
 
-Partial Module RENVEVIAGraphFunctions
+Partial Module AFTGraphFunctions
     '***********************************************************************
     ' Handles all "Profile" graphs
     '***********************************************************************
@@ -248,9 +248,9 @@ Partial Module RENVEVIAGraphFunctions
 
     End Function
 
-    Public Function BuildAllForceSeriesForScenario(Instruction As RENVEVIAGraphInstruction_Standard,
-                                                         ParamInfo As RENVEVIAGraphParameterInfo,
-                                                         ScenarioIndex As Integer, YAxisNum As Integer, AddScenarioText As Boolean) As List(Of RENVEVIASeries)
+    Public Function BuildAllForceSeriesForScenario(Instruction As AFTGraphInstruction_Standard,
+                                                         ParamInfo As AFTGraphParameterInfo,
+                                                         ScenarioIndex As Integer, YAxisNum As Integer, AddScenarioText As Boolean) As List(Of AFTSeries)
 
 
     End Function

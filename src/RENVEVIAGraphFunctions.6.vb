@@ -1,4 +1,4 @@
-Partial Module RENVEVIAGraphFunctions
+Partial Module AFTGraphFunctions
 
 #Region "Compressor/Pump Graphs"
 
@@ -8,12 +8,12 @@ Partial Module RENVEVIAGraphFunctions
     ''' recorded. The model is restored afterwards. Only series holding at least one point are
     ''' returned, so a cancelled run gives partial or no series.
     ''' </summary>
-    Function BuildPvSSeries_SinglePump_SystemCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, _
-                                                   PumpTag As Integer) As List(Of RENVEVIASeries)
+    Function BuildPvSSeries_SinglePump_SystemCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem, _
+                                                   PumpTag As Integer) As List(Of AFTSeries)
 
         Dim JumpOutOfSolver As Boolean
         Dim TotalMassFlow As Single
-        Dim SeriesList As New List(Of RENVEVIASeries)
+        Dim SeriesList As New List(Of AFTSeries)
         Dim PumpJctIndex As Integer = JctIndexFromTag(PumpTag)
         Dim OriginalNumberOfPoints As Integer = Instruction.NumberOfPointsPerCurve
         ' Restoration points are taken before anything is changed; they are copied back after the
@@ -37,12 +37,12 @@ Partial Module RENVEVIAGraphFunctions
         Dim FlowRange As Single
         Dim PumpdH As Boolean
         Dim MaxHead As Single
-        Dim SystemSeries As RENVEVIASeries
-        Dim CorrectedSeries As RENVEVIASeries
-        Dim CorrectionSeries As RENVEVIASeries
+        Dim SystemSeries As AFTSeries
+        Dim CorrectedSeries As AFTSeries
+        Dim CorrectionSeries As AFTSeries
 
         Try
-            Dim PumpCurveSeiresSet As RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = Instruction.PumpCurveSetByTag(PumpTag)
+            Dim PumpCurveSeiresSet As AFTGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = Instruction.PumpCurveSetByTag(PumpTag)
             Instruction.CurveExplanation.Append(vbCr & PumpTypeText & " curve for " & PumpTypeText & ":" & GlobalDeclarations.JctObj(PumpJctIndex).NumberAndName(True, 1, True))
 
             Instruction.CurveExplanation.Append(vbCr & "Curves shown as:" & vbCr & vbTab & PressureParameterText(Instruction.PressureType) & " in " & Instruction.PressureUnits & " vs." & vbCr & vbTab & _
@@ -186,10 +186,10 @@ Partial Module RENVEVIAGraphFunctions
             Graph.FormGraphCancel.DisplayStatus(PumpText, True)
 
             'System curve stored as first series.
-            SystemSeries = New RENVEVIASeries
+            SystemSeries = New AFTSeries
             If EnableBrownGarnerelFeatures Then
-                If ShowCorrected Then CorrectedSeries = New RENVEVIASeries
-                If ShowCorrection Then CorrectionSeries = New RENVEVIASeries
+                If ShowCorrected Then CorrectedSeries = New AFTSeries
+                If ShowCorrection Then CorrectionSeries = New AFTSeries
             End If
             For ComputeLoop As Integer = 1 To NumPointsToGraph
                 VFlowStep = (ComputeLoop - 1) * UserInputFlowStep + FlowRange

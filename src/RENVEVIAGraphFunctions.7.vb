@@ -1,8 +1,8 @@
-Partial Module RENVEVIAGraphFunctions
+Partial Module AFTGraphFunctions
 
 
-    Public Function BuildPvSSeries_SinglePump_PumpCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of RENVEVIASeries)
-        BuildPvSSeries_SinglePump_PumpCurve = New List(Of RENVEVIASeries)
+    Public Function BuildPvSSeries_SinglePump_PumpCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of AFTSeries)
+        BuildPvSSeries_SinglePump_PumpCurve = New List(Of AFTSeries)
         Dim JctNum As Integer
         Dim Line As String
 
@@ -11,7 +11,7 @@ Partial Module RENVEVIAGraphFunctions
         ' Curves are built only when PumpType is 0 or less; otherwise the returned list is empty.
         Dim PlotCompressorCurve As Boolean = GlobalDeclarations.JctObj(JctNum).JPump.PumpType <= 0
 
-        Dim PumpCurveSet As RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = Instruction.PumpCurveSetByTag(PumpTag)
+        Dim PumpCurveSet As AFTGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = Instruction.PumpCurveSetByTag(PumpTag)
 
         Dim JctInformation As GraphData_Form.JctInfo = Instruction.GetPumpData(PumpTag)
 
@@ -76,11 +76,11 @@ Partial Module RENVEVIAGraphFunctions
         If PlotCompressorCurve Then
             ' Keys are speed cycles, and the first PlotType in each list picks the speed, so every
             ' list must be non-empty.
-            Dim CurvesToPlot As Dictionary(Of Integer, List(Of RENVEVIAGraphInstruction_PumpvSystem.PlotType)) = PumpCurveSet.GetCurvesToPlotByLoop(JctNum)
+            Dim CurvesToPlot As Dictionary(Of Integer, List(Of AFTGraphInstruction_PumpvSystem.PlotType)) = PumpCurveSet.GetCurvesToPlotByLoop(JctNum)
             For Each PumpSpeedCycle As Integer In CurvesToPlot.Keys
-                Dim PlotCurveAtMin As Boolean = CurvesToPlot(PumpSpeedCycle).Contains(RENVEVIAGraphInstruction_PumpvSystem.PlotType.AOR)
-                Dim PlotCurveAtMax As Boolean = CurvesToPlot(PumpSpeedCycle).Contains(RENVEVIAGraphInstruction_PumpvSystem.PlotType.POR)
-                Dim CurvePlotType As RENVEVIAGraphInstruction_PumpvSystem.PlotType = CurvesToPlot(PumpSpeedCycle)(0)
+                Dim PlotCurveAtMin As Boolean = CurvesToPlot(PumpSpeedCycle).Contains(AFTGraphInstruction_PumpvSystem.PlotType.AOR)
+                Dim PlotCurveAtMax As Boolean = CurvesToPlot(PumpSpeedCycle).Contains(AFTGraphInstruction_PumpvSystem.PlotType.POR)
+                Dim CurvePlotType As AFTGraphInstruction_PumpvSystem.PlotType = CurvesToPlot(PumpSpeedCycle)(0)
 
                 Dim FlowList As List(Of Single) = New List(Of Single)
                 Dim PressureList As List(Of Single) = New List(Of Single)
@@ -96,18 +96,18 @@ Partial Module RENVEVIAGraphFunctions
                 Dim AvgPressureAtMax As Single
                 Dim Flow As Single
                 Dim Pressure As Single
-                Dim Series As RENVEVIASeries
+                Dim Series As AFTSeries
 
 
                 Select Case CurvePlotType
-                    Case RENVEVIAGraphInstruction_PumpvSystem.PlotType.CurveAt100
+                    Case AFTGraphInstruction_PumpvSystem.PlotType.CurveAt100
                         SpeedFraction = 1
                         AORPORSpeed = Graph.AORPORProcessor.PumpSpeedEnum.FullSpeed
                         ' Runout is converted to graph units and scaled linearly by speed.
                         ' Example: runout 500 in pump units, flowconv 1 and speed 0.8 give a limit
                         ' of 400.
                         NotGreaterThanRunoutCorrected = GlobalDeclarations.JctObj(JctNum).JPump.PumpConfig(GlobalDeclarations.JctObj(JctNum).JPump.CurrentConfig).RunoutFlow / flowconv * SpeedFraction
-                    Case RENVEVIAGraphInstruction_PumpvSystem.PlotType.CurveAtMin
+                    Case AFTGraphInstruction_PumpvSystem.PlotType.CurveAtMin
                         ' MinPumpSpeed is used only when it is strictly between 0 and 1. Otherwise
                         ' the curve is computed at full speed, although its label still shows the
                         ' configured minimum.
@@ -144,7 +144,7 @@ Partial Module RENVEVIAGraphFunctions
                     Instruction.AORPORProc.AddPump(JctNum, AORPORSpeed, False, Instruction.FlowUnits, Instruction.FlowType, SpeedFraction)
                 End If
 
-                If CurvesToPlot(PumpSpeedCycle).Contains(RENVEVIAGraphInstruction_PumpvSystem.PlotType.Corrected) And (PlotCurveAtMin Or PlotCurveAtMax) Then
+                If CurvesToPlot(PumpSpeedCycle).Contains(AFTGraphInstruction_PumpvSystem.PlotType.Corrected) And (PlotCurveAtMin Or PlotCurveAtMax) Then
                     Instruction.AORPORProc.AddPump(JctNum, AORPORSpeed, True, Instruction.FlowUnits, Instruction.FlowType, SpeedFraction)
                 End If
 
@@ -198,7 +198,7 @@ Partial Module RENVEVIAGraphFunctions
 
                     Instruction.CurveExplanation.Append(vbCr & Line)
 
-                    If CurvesToPlot(PumpSpeedCycle).Contains(RENVEVIAGraphInstruction_PumpvSystem.PlotType.Corrected) Then
+                    If CurvesToPlot(PumpSpeedCycle).Contains(AFTGraphInstruction_PumpvSystem.PlotType.Corrected) Then
                         Try
                             ' PumpNum is always 0 here, and the table is looked up by mass flow in
                             ' lbm/s. If the lookup throws, the loss from the previous point is
@@ -254,7 +254,7 @@ Partial Module RENVEVIAGraphFunctions
                     ' FinalizePoints below runs only for the uncorrected set.
                     Instruction.AORPORProc.ProcessPoints(JctNum, FlowList, PressureList, AORPORSpeed, False)
 
-                    If CurvesToPlot(PumpSpeedCycle).Contains(RENVEVIAGraphInstruction_PumpvSystem.PlotType.Corrected) Then
+                    If CurvesToPlot(PumpSpeedCycle).Contains(AFTGraphInstruction_PumpvSystem.PlotType.Corrected) Then
                         FlowListForCorrectedData.Add(HotFlow)
                         PressureListForCorrectedData.Add(HotStationPressure)
                         Instruction.AORPORProc.ProcessPoints(JctNum, FlowListForCorrectedData, PressureListForCorrectedData, AORPORSpeed, True)
@@ -264,9 +264,9 @@ Partial Module RENVEVIAGraphFunctions
                 Instruction.AORPORProc.FinalizePoints(JctNum, AORPORSpeed, False)
 
                 Select Case CurvePlotType
-                    Case RENVEVIAGraphInstruction_PumpvSystem.PlotType.CurveAt100
+                    Case AFTGraphInstruction_PumpvSystem.PlotType.CurveAt100
                         Line = PumpTypeText & " Curve " & AddParen("J" & GlobalDeclarations.JctObj(JctNum).Number.ToString & " @ 100%")
-                    Case RENVEVIAGraphInstruction_PumpvSystem.PlotType.CurveAtMin
+                    Case AFTGraphInstruction_PumpvSystem.PlotType.CurveAtMin
                         Line = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGRAPH_INFO, PumpTypeText & " Curve") & " " & AddParen("J" & GlobalDeclarations.JctObj(JctNum).Number.ToString & " Min @ " & GlobalDeclarations.JctObj(JctNum).JPump.MinPumpSpeed * 100 & "%")
                     Case Else
                         If Not SpeedFraction = 1 Then
@@ -276,7 +276,7 @@ Partial Module RENVEVIAGraphFunctions
                         End If
                 End Select
 
-                Series = New RENVEVIASeries(Line, _
+                Series = New AFTSeries(Line, _
                   FlowList, _
                   PressureList, _
                   Nothing, _
@@ -285,7 +285,7 @@ Partial Module RENVEVIAGraphFunctions
 
                 BuildPvSSeries_SinglePump_PumpCurve.Add(Series)
 
-                If CurvesToPlot(PumpSpeedCycle).Contains(RENVEVIAGraphInstruction_PumpvSystem.PlotType.Corrected) Then
+                If CurvesToPlot(PumpSpeedCycle).Contains(AFTGraphInstruction_PumpvSystem.PlotType.Corrected) Then
                     Select Case AORPORSpeed
                         Case Graph.AORPORProcessor.PumpSpeedEnum.FullSpeed
                             Line = PumpTypeText & " Curve Corrected " & AddParen("J" & GlobalDeclarations.JctObj(JctNum).Number.ToString & " @ 100%")
@@ -300,7 +300,7 @@ Partial Module RENVEVIAGraphFunctions
                     End Select
 
 
-                    Dim SeriesCorrected As RENVEVIASeries = New RENVEVIASeries(Line, _
+                    Dim SeriesCorrected As AFTSeries = New AFTSeries(Line, _
                       FlowListForCorrectedData, _
                       PressureListForCorrectedData, _
                       Nothing, _
@@ -318,8 +318,8 @@ Partial Module RENVEVIAGraphFunctions
     End Function
 
 
-    Public Function BuildPvSSeries_SinglePump_PumpEfficiencyCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of RENVEVIASeries)
-        BuildPvSSeries_SinglePump_PumpEfficiencyCurve = New List(Of RENVEVIASeries)
+    Public Function BuildPvSSeries_SinglePump_PumpEfficiencyCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of AFTSeries)
+        BuildPvSSeries_SinglePump_PumpEfficiencyCurve = New List(Of AFTSeries)
         Dim JctNum As Integer
 
         JctNum = JctIndexFromTag(PumpTag)

@@ -1,10 +1,10 @@
 Imports System.Text
 
-Partial Module RENVEVIAGraphFunctions
-    Public Function BuildPvSSeries_MultiPump_CompositePumpCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByVal ShowCatalog As Boolean, ByVal ShowCorrected As Boolean) _
-    As List(Of RENVEVIASeries)
+Partial Module AFTGraphFunctions
+    Public Function BuildPvSSeries_MultiPump_CompositePumpCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem, ByVal ShowCatalog As Boolean, ByVal ShowCorrected As Boolean) _
+    As List(Of AFTSeries)
 
-        Dim ReturnVec As New List(Of RENVEVIASeries)
+        Dim ReturnVec As New List(Of AFTSeries)
 
         Dim NumPumpsInCurve As Integer = Instruction.PumpCurveSetByTag.Count
 
@@ -24,7 +24,7 @@ Partial Module RENVEVIAGraphFunctions
         Dim FlowStep As Single
 
         ' Any curve type other than Parallel is treated as series.
-        If Instruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel Then
+        If Instruction.PumpSysCurveType = AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel Then
             RelationshipIdx = 1
             RelationshipText = "Parallel"
         Else
@@ -261,13 +261,13 @@ Partial Module RENVEVIAGraphFunctions
             ' When the corrected curve is shown, it replaces the catalog curve instead of
             ' appearing next to it.
             If ShowCatalog And Not ShowCorrected Then
-                Dim NewSeries As New RENVEVIASeries("", ReportedFlowValues, ReportedDPValues, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
+                Dim NewSeries As New AFTSeries("", ReportedFlowValues, ReportedDPValues, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
                 NewSeries.Name = "Composite " & PumpTypeText & " Curve (All)"
                 ReturnVec.Add(NewSeries)
             End If
 
             If ShowCorrected Then
-                Dim NewSeries As New RENVEVIASeries("", ReportedFlowValues, CorrectedDPValues, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
+                Dim NewSeries As New AFTSeries("", ReportedFlowValues, CorrectedDPValues, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
 
                 NewSeries.Name = "Composite " & PumpTypeText & " Curve Corrected (All)"
                 ReturnVec.Add(NewSeries)
@@ -281,15 +281,15 @@ Partial Module RENVEVIAGraphFunctions
     ''' <summary>
     ''' Always returns an empty list. The only other step resets the status display.
     ''' </summary>
-    Public Function BuildPvSSeries_MultiPump_EfficiencyCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem) As List(Of RENVEVIASeries)
-        Dim ReturnVec As New List(Of RENVEVIASeries)
+    Public Function BuildPvSSeries_MultiPump_EfficiencyCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem) As List(Of AFTSeries)
+        Dim ReturnVec As New List(Of AFTSeries)
 
         Graph.FormGraphCancel.DisplayStatus("", True)
 
         Return ReturnVec
     End Function
 
-    Private Function GetCompositeCurveRawData(ByVal PumpWorkingDataByTag As Dictionary(Of Integer, PvS_PumpWorkingData), ByRef Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByRef ErrFlag As Boolean, ByVal GetCorrectedCurve As Boolean) As RawDataSet
+    Private Function GetCompositeCurveRawData(ByVal PumpWorkingDataByTag As Dictionary(Of Integer, PvS_PumpWorkingData), ByRef Instruction As AFTGraphInstruction_PumpvSystem, ByRef ErrFlag As Boolean, ByVal GetCorrectedCurve As Boolean) As RawDataSet
         Dim AddStr As StringBuilder = Instruction.CurveExplanation
 
         Dim ReturnVec As New RawDataSet

@@ -8,28 +8,18 @@ Imports MaterialDatabase_DataAccess
 Imports Northwoods.Go
 
 
-Partial Module RENVEVIAGraphFunctions
+Partial Module AFTGraphFunctions
 
 #Region "Series Classes"
-    Partial Friend Class RENVEVIAGraphData
-
-        Friend Title As String
-        Friend XTitle As String
-        Friend YTitles As List(Of String)
-        Friend Series As List(Of RENVEVIASeries)
-        Friend JunctionLabelInfo As Hashtable
-        Friend GraphInstruction As RENVEVIAGraphInstruction
-
-        Friend AnySkipped As Boolean
-        Friend MaxNumSkipped As Integer
+    Partial Friend Class AFTGraphData
 
         Friend Sub ReorderPvSSeries()
-            Dim ReorderedList As New List(Of RENVEVIASeries)
+            Dim ReorderedList As New List(Of AFTSeries)
             For i = 0 To 7  'the various series names that reorder
                 ' A series goes into the first pass whose name test it meets and is skipped in
                 ' later passes, so the pass order sets the plot order. Pass 7 picks up every
                 ' remaining series, so none are dropped.
-                For Each Srs As RENVEVIASeries In Series
+                For Each Srs As AFTSeries In Series
                     Dim ReorderThis As Boolean = False
                     Select Case i
                         Case 0
@@ -64,11 +54,11 @@ Partial Module RENVEVIAGraphFunctions
 
         Private Function ValidateSeriesData() As String
             'Returns a string used to create a text alert so the user can no which series were removed and why msg reqd in STill P mode
-            Dim ValidatedSeries As New List(Of RENVEVIASeries)
+            Dim ValidatedSeries As New List(Of AFTSeries)
             ' Collects plotted series with no Y value above the GetSpecialOutputFlags(4, False)
             ' value. A series with empty YData also lands here. Each name is returned on its own
             ' line with a leading "*". The result is an empty string when none qualify.
-            For Each Srs As RENVEVIASeries In Series
+            For Each Srs As AFTSeries In Series
                 If Not Srs.PlotSeries Then Continue For
                 Dim SolutionPoints As Boolean = False
                 For Each Val As Single In Srs.YData
@@ -81,7 +71,7 @@ Partial Module RENVEVIAGraphFunctions
                 End If
             Next
             Dim OutStr As String = ""
-            For Each Srs As RENVEVIASeries In ValidatedSeries
+            For Each Srs As AFTSeries In ValidatedSeries
                 OutStr += vbCrLf & "*" + Srs.Name
             Next
             Return OutStr
@@ -138,7 +128,7 @@ Partial Module RENVEVIAGraphFunctions
 
                 Dim SecondAxisSeries As New List(Of DevExpress.XtraCharts.Series)
                 Dim Srs As New List(Of DevExpress.XtraCharts.Series)
-                For Each S As RENVEVIASeries In Series
+                For Each S As AFTSeries In Series
                     If Not S.PlotSeries Then Continue For
                     Dim ChartSrs As DevExpress.XtraCharts.Series
                     If AnimationRedraw Then
@@ -209,8 +199,8 @@ Partial Module RENVEVIAGraphFunctions
                 If GraphInstruction.GraphType = GraphTypeEnum.PumpVsSystemCurve Then
                     ' Assumes every PumpVsSystemCurve instruction is an
                     ' RENVEVIAGraphInstruction_PumpvSystem.
-                    Dim CastInstruction = DirectCast(GraphInstruction, RENVEVIAGraphInstruction_PumpvSystem)
-                    If Not CastInstruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
+                    Dim CastInstruction = DirectCast(GraphInstruction, AFTGraphInstruction_PumpvSystem)
+                    If Not CastInstruction.PumpSysCurveType = AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
                         Dim TempSeriesList As List(Of DevExpress.XtraCharts.Series)
                         TempSeriesList = CastInstruction.AORPORProc.FinalizeSeries(CastInstruction.PumpCurveSetByTag)
 
@@ -290,7 +280,7 @@ Partial Module RENVEVIAGraphFunctions
 
                 Dim SecondAxisSeries As New List(Of DevExpress.XtraCharts.Series)
                 Dim Srs As New List(Of DevExpress.XtraCharts.Series)
-                For Each S As RENVEVIASeries In Series
+                For Each S As AFTSeries In Series
                     If Not S.PlotSeries Then Continue For
                     Dim ChartSrs As DevExpress.XtraCharts.Series
                     If AnimationRedraw Then
@@ -395,24 +385,24 @@ Partial Module RENVEVIAGraphFunctions
     End Class
 
     Friend Class RENVEVIAAnimatedGraphData
-        Inherits RENVEVIAGraphData
+        Inherits AFTGraphData
 
-        Friend StaticSeries As New List(Of RENVEVIASeries)
-        Friend SeriesByTimestep As New Dictionary(Of Integer, List(Of RENVEVIASeries))
-        Friend ParameterInfo As RENVEVIAGraphParameterInfo
+        Friend StaticSeries As New List(Of AFTSeries)
+        Friend SeriesByTimestep As New Dictionary(Of Integer, List(Of AFTSeries))
+        Friend ParameterInfo As AFTGraphParameterInfo
 
         Private Sub ReoderAnimationSeries()
-            Dim TempSeries As New Dictionary(Of String, Dictionary(Of Integer, List(Of RENVEVIASeries)))
-            Dim DesignAlertSeries As New List(Of RENVEVIASeries)
+            Dim TempSeries As New Dictionary(Of String, Dictionary(Of Integer, List(Of AFTSeries)))
+            Dim DesignAlertSeries As New List(Of AFTSeries)
             ' Pass 0 makes a bucket per scenario. Pass 1 files plain series by scenario and
             ' parameter. Pass 2 appends Max, Min and Steady-State series after them in the same
             ' parameter group, and collects design alerts to go last.
             For i = 0 To 2
-                For Each S As RENVEVIASeries In Series
+                For Each S As AFTSeries In Series
                     Dim Scenario As String = ""
                     ' Assumes the instruction is an RENVEVIAGraphInstruction_Standard. More than
                     ' one scenario means names carry a scenario prefix.
-                    If DirectCast(GraphInstruction, RENVEVIAGraphInstruction_Standard).TimeStepRangeByScenario.Count > 1 Then
+                    If DirectCast(GraphInstruction, AFTGraphInstruction_Standard).TimeStepRangeByScenario.Count > 1 Then
                         ' Takes the name up to two characters before the last "-", so "Case A -
                         ' Flow" gives "Case A". Names must contain a "-" here. Without one, the
                         ' length is negative and Substring throws.
@@ -422,7 +412,7 @@ Partial Module RENVEVIAGraphFunctions
                     End If
                     If i = 0 Then
                         If Not TempSeries.ContainsKey(Scenario) Then
-                            TempSeries.Add(Scenario, New Dictionary(Of Integer, List(Of RENVEVIASeries)))
+                            TempSeries.Add(Scenario, New Dictionary(Of Integer, List(Of AFTSeries)))
                         End If
                     ElseIf i = 1 Then
                         If Not S.Name.Contains("Max") AndAlso
@@ -434,7 +424,7 @@ Partial Module RENVEVIAGraphFunctions
                                 ' Series that are not design alerts must have ParameterInfo set,
                                 ' since it keys the grouping.
                                 If Not TempSeries(Scenario).ContainsKey(S.ParameterInfo.ParameterID) Then
-                                    TempSeries(Scenario).Add(S.ParameterInfo.ParameterID, New List(Of RENVEVIASeries))
+                                    TempSeries(Scenario).Add(S.ParameterInfo.ParameterID, New List(Of AFTSeries))
                                 End If
                                 TempSeries(Scenario)(S.ParameterInfo.ParameterID).Add(S)
                             End If
@@ -443,7 +433,7 @@ Partial Module RENVEVIAGraphFunctions
                         If Not S.IsDesignAlertSeries Then
                             If S.Name.Contains("Max") Or S.Name.Contains("Min") Or S.Name.Contains("Steady-State") Then
                                 If Not TempSeries(Scenario).ContainsKey(S.ParameterInfo.ParameterID) Then
-                                    TempSeries(Scenario).Add(S.ParameterInfo.ParameterID, New List(Of RENVEVIASeries))
+                                    TempSeries(Scenario).Add(S.ParameterInfo.ParameterID, New List(Of AFTSeries))
                                 End If
                                 TempSeries(Scenario)(S.ParameterInfo.ParameterID).Add(S)
                             End If
@@ -454,16 +444,16 @@ Partial Module RENVEVIAGraphFunctions
                 Next
             Next
 
-            Dim SeriesList As New List(Of RENVEVIASeries)
+            Dim SeriesList As New List(Of AFTSeries)
             For Each Scenario As String In TempSeries.Keys
                 For Each Param As Integer In TempSeries(Scenario).Keys
-                    For Each S As RENVEVIASeries In TempSeries(Scenario)(Param)
+                    For Each S As AFTSeries In TempSeries(Scenario)(Param)
                         SeriesList.Add(S)
                     Next
                 Next
             Next
             'Now add ther design alerts
-            For Each S As RENVEVIASeries In DesignAlertSeries
+            For Each S As AFTSeries In DesignAlertSeries
                 SeriesList.Add(S)
             Next
 

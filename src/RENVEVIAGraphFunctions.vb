@@ -5,7 +5,7 @@ Imports DevExpress.XtraCharts
 Imports DevExpress.XtraVerticalGrid.Rows
 
 
-Partial Module RENVEVIAGraphFunctions
+Partial Module AFTGraphFunctions
 
     ''' <summary>
     ''' Evaluated once when the module is first used. Apps 1 and 9 read "Pump", every other app
@@ -19,10 +19,10 @@ Partial Module RENVEVIAGraphFunctions
 
 #Region "Build Data Object from Instruction"
 
-    Public Function BuildRENVEVIAGraphDataFromInstruction(ByVal Instruction As RENVEVIAGraphInstruction) As List(Of RENVEVIAGraphData)
-        Dim Result As New List(Of RENVEVIAGraphData)
+    Public Function BuildRENVEVIAGraphDataFromInstruction(ByVal Instruction As AFTGraphInstruction) As List(Of AFTGraphData)
+        Dim Result As New List(Of AFTGraphData)
         Dim IsAnimated As Boolean = False
-        If TypeOf Instruction Is RENVEVIAGraphInstruction_Standard Then IsAnimated = CType(Instruction, RENVEVIAGraphInstruction_Standard).AnimateMode
+        If TypeOf Instruction Is AFTGraphInstruction_Standard Then IsAnimated = CType(Instruction, AFTGraphInstruction_Standard).AnimateMode
         Select Case Instruction.GraphType
             Case GraphTypeEnum.TransientPipe, GraphTypeEnum.TransientJct
                 ' The animation flag is passed only for profile graphs. System curves and
@@ -37,7 +37,7 @@ Partial Module RENVEVIAGraphFunctions
 
         ' Every graph type other than the two system curves is handled as a Standard instruction.
         If Not Instruction.GraphType = GraphTypeEnum.PumpVsSystemCurve And Not Instruction.GraphType = GraphTypeEnum.SlurrySystemCurve Then
-            Dim StandardInstruction As RENVEVIAGraphInstruction_Standard = Instruction
+            Dim StandardInstruction As AFTGraphInstruction_Standard = Instruction
             ' Makes sure the current scenario is always plotted, with its time-step range in
             ' seconds.
             If Not StandardInstruction.TimeStepRangeByScenario.ContainsKey(ScenarioMgr.CurrentNumber) Then StandardInstruction.TimeStepRangeByScenario.Add(ScenarioMgr.CurrentNumber, FORMGraphData.GetTimeStepRangeForScenario(ScenarioMgr.CurrentNumber, "seconds", True))
@@ -45,11 +45,11 @@ Partial Module RENVEVIAGraphFunctions
                 ' Cleared per parameter, so the names plotted for one parameter do not carry over
                 ' to the next.
                 DesignAlertNamePlotted.Clear()
-                Dim NewGraphData As RENVEVIAGraphData
+                Dim NewGraphData As AFTGraphData
                 ' Any animation mode other than None gets animated graph data with per-frame
                 ' series.
-                If StandardInstruction.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.None Then
-                    NewGraphData = New RENVEVIAGraphData
+                If StandardInstruction.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.None Then
+                    NewGraphData = New AFTGraphData
                 Else
                     NewGraphData = New RENVEVIAAnimatedGraphData
                 End If
@@ -120,8 +120,8 @@ Partial Module RENVEVIAGraphFunctions
                             If Not FORMGraph.ScenarioIDXsExisting.Contains(scenKey) Then Continue For
                             ' Frame 0 is shared by all scenarios. Each scenario adds its own
                             ' series, tagged with its scenario index.
-                            If Not AnimGraph.SeriesByTimestep.ContainsKey(0) Then AnimGraph.SeriesByTimestep.Add(0, New List(Of RENVEVIASeries))
-                            Dim TempSeries As New List(Of RENVEVIASeries)
+                            If Not AnimGraph.SeriesByTimestep.ContainsKey(0) Then AnimGraph.SeriesByTimestep.Add(0, New List(Of AFTSeries))
+                            Dim TempSeries As New List(Of AFTSeries)
                             TempSeries.AddRange(BuildProfileSeriesForScenarioAtTimeStep(NewGraphData, scenKey, 0, True))
                             For Each S In TempSeries
                                 S.ScenarioIndex = scenKey
@@ -159,13 +159,13 @@ Partial Module RENVEVIAGraphFunctions
             Next
         Else  ' pump vs system or slurry system curve
             FORMGraph.RunningSolverForSystemCurve = True 'this controls the Running Solver message on the graphics screen
-            Dim NewGraphData As New RENVEVIAGraphData
-            Dim SystemInstruction As RENVEVIAGraphInstruction_PumpvSystem = Instruction
+            Dim NewGraphData As New AFTGraphData
+            Dim SystemInstruction As AFTGraphInstruction_PumpvSystem = Instruction
             Dim AnnoFrm As Cancel_Form = New Cancel_Form()
             Try
                 ' Only display this if there's no ongoing run
                 If Not AnyGraphAnnotationsGenerating() Then
-                    AnnoFrm.ShowGenericMessage(RENVEVIAAppName, "Plotting Graph Annotation. Please Wait...", False)
+                    AnnoFrm.ShowGenericMessage(AFTAppName, "Plotting Graph Annotation. Please Wait...", False)
                     AnnoFrm.Show()
                 End If
 
@@ -173,9 +173,9 @@ Partial Module RENVEVIAGraphFunctions
                     ' The composite curve set is taken out of PumpCurveSetByTag so that the Count
                     ' = 1 test and the per-pump loop below see only real pumps. It is put back
                     ' under key 99999999 once the series are built.
-                    Dim ExtraPumpCombinedCrvSet As RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = SystemInstruction.GetCompositeCurveSetAndDetach()
+                    Dim ExtraPumpCombinedCrvSet As AFTGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = SystemInstruction.GetCompositeCurveSetAndDetach()
 
-                    If SystemInstruction.PumpSysCurveType <> RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
+                    If SystemInstruction.PumpSysCurveType <> AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
                         If SystemInstruction.PumpCurveSetByTag.Count = 1 Then
 
                             Dim PumpNum As Integer = SystemInstruction.GetFirstCurveSetPumpTag
@@ -226,13 +226,13 @@ Partial Module RENVEVIAGraphFunctions
         Return Result
     End Function
 
-    Private Function ParamRequiresAllStations(ByVal Instruction As RENVEVIAGraphInstruction, ByVal Param As RENVEVIAGraphParameterInfo) As Boolean
-        Dim StandardInstruction As RENVEVIAGraphInstruction_Standard = Instruction
+    Private Function ParamRequiresAllStations(ByVal Instruction As AFTGraphInstruction, ByVal Param As AFTGraphParameterInfo) As Boolean
+        Dim StandardInstruction As AFTGraphInstruction_Standard = Instruction
         If Instruction.GraphType = GraphTypeEnum.Profile Then
             ' In Output animation mode this always returns True, because the inner test cannot
             ' fail.
-            If StandardInstruction.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.Output Then
-                If StandardInstruction.AnimateMode <> RENVEVIAGraphInstruction_Standard.AnimationMode.Solver Then Return True
+            If StandardInstruction.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.Output Then
+                If StandardInstruction.AnimateMode <> AFTGraphInstruction_Standard.AnimationMode.Solver Then Return True
             Else
                 If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady Then
                     Return False
@@ -259,13 +259,13 @@ Partial Module RENVEVIAGraphFunctions
     ''' ScenarioIDXsExisting, adds one error message and returns False. The remaining pipes and
     ''' paths of that scenario are not checked.
     ''' </summary>
-    Private Function PathSatisfiesAllStations(ByVal StandardInstruction As RENVEVIAGraphInstruction_Standard, ByVal ScenarioIndex As Integer) As Boolean
+    Private Function PathSatisfiesAllStations(ByVal StandardInstruction As AFTGraphInstruction_Standard, ByVal ScenarioIndex As Integer) As Boolean
         For Each PathName In StandardInstruction.ProfilePlotFlowPathByGroupName.Keys
             For Each PipeIndex As Integer In StandardInstruction.ProfilePlotFlowPathByGroupName(PathName).PipeIndices
                 ' Maps the pipe number to its index in the output file, so the file for
                 ' ScenarioIndex must already be open.
                 Dim TransOutIndex As Integer = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, PipeObj.Item(PipeIndex).Number, 0)
-                If TransOutFile.PipeTransWHOutType(TransOutIndex) <> PipeOutputTypeEnum.pipeOutputSegment And StandardInstruction.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.Output Then
+                If TransOutFile.PipeTransWHOutType(TransOutIndex) <> PipeOutputTypeEnum.pipeOutputSegment And StandardInstruction.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.Output Then
                     FORMGraph.ScenarioIDXsExisting.Remove(ScenarioIndex)
                     FORMGraph.ErrorMessages.Add("The path for scenario " & ScenarioMgr.Scenario(ScenarioIndex).Name & " cannot be plotted because at least one selected pipe has incomplete Output File information." & vbNewLine &
                         "To change the Output Stations for these pipes, go to Analysis Setup -> Pipe Sectioning and Output -> Output Pipe Stations.")
@@ -286,8 +286,8 @@ Partial Module RENVEVIAGraphFunctions
         Return True
     End Function
 
-    Public Function GetAllStandardGraphSeriesForScenario(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal ParamInfo As RENVEVIAGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of RENVEVIASeries)
-        Dim Result As New List(Of RENVEVIASeries)
+    Public Function GetAllStandardGraphSeriesForScenario(ByVal Instruction As AFTGraphInstruction_Standard, ByVal ParamInfo As AFTGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of AFTSeries)
+        Dim Result As New List(Of AFTSeries)
         Select Case Instruction.GraphType
             ' Graph types not listed here give an empty list.
             Case GraphTypeEnum.TransientPipe
@@ -310,7 +310,7 @@ Partial Module RENVEVIAGraphFunctions
         Return Result
     End Function
 
-    Private Function CombineAxes(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal ParentParamID As Integer, ByVal LinkParamID As Integer) As Boolean
+    Private Function CombineAxes(ByVal Instruction As AFTGraphInstruction_Standard, ByVal ParentParamID As Integer, ByVal LinkParamID As Integer) As Boolean
         Dim TwoYParams As New List(Of Integer)
         ' On transient pipe graphs, flow rate, suction pressure and discharge pressure share one
         ' axis only when both parameters are in that set.

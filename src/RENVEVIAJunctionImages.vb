@@ -497,7 +497,7 @@ Public Class RENVEVIAJunctionImages
             Return bitmap
         Catch ex As Exception
             ' A decode failure returns a 32x32 placeholder, so callers never get Nothing.
-            Return New Bitmap(My.Resources.renvevia16_Delete, 32, 32)
+            Return New Bitmap(My.Resources.aft16_Delete, 32, 32)
         End Try
     End Function
 

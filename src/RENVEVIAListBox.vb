@@ -5,12 +5,12 @@
 Public Class RENVEVIAListBox
 
   Inherits System.Windows.Forms.ListBox
-  Implements RENVEVIAListControl
+  Implements AFTListControl
 
   Private mRENVEVIADefaultValue As Integer
   Private mRENVEVIADefaultNAme As String
 
-  Private mRENVEVIAList As New System.ComponentModel.BindingList(Of RENVEVIAListItem)
+  Private mRENVEVIAList As New System.ComponentModel.BindingList(Of AFTListItem)
   Private BindStarted As Boolean = False
   Public Property SelectedIndexLast As Integer
 
@@ -18,13 +18,13 @@ Public Class RENVEVIAListBox
     MyBase.New()
     ' do nothing here
   End Sub
-  Public Sub BindEnd() Implements RENVEVIAListControl.BindEnd
+  Public Sub BindEnd() Implements AFTListControl.BindEnd
     Me.DataSource = mRENVEVIAList
   End Sub
-  Public Sub BindStart() Implements RENVEVIAListControl.BindStart
+  Public Sub BindStart() Implements AFTListControl.BindStart
     '   caution, lots of hidden code
     Me.DataSource = Nothing
-    mRENVEVIAList = New System.ComponentModel.BindingList(Of RENVEVIAListItem)
+    mRENVEVIAList = New System.ComponentModel.BindingList(Of AFTListItem)
     mRENVEVIAList.AllowNew = True
     mRENVEVIAList.AllowRemove = True
     mRENVEVIAList.RaiseListChangedEvents = True
@@ -41,13 +41,13 @@ Public Class RENVEVIAListBox
 
     BindStart()
     For EnumIndex As Integer = 0 To enumNames.Length - 1
-      RENVEVIAList.Add(New RENVEVIAListItem(enumNames(EnumIndex), CType(enumValues.GetValue(EnumIndex), Integer)))
+      RENVEVIAList.Add(New AFTListItem(enumNames(EnumIndex), CType(enumValues.GetValue(EnumIndex), Integer)))
     Next
     BindEnd()
   End Sub
 
   <System.ComponentModel.Browsable(False)>
-  Friend ReadOnly Property RENVEVIAList() As System.ComponentModel.BindingList(Of RENVEVIAListItem)
+  Friend ReadOnly Property RENVEVIAList() As System.ComponentModel.BindingList(Of AFTListItem)
     Get
       If BindStarted = False Then
         System.Diagnostics.Debugger.Break()
@@ -56,7 +56,7 @@ Public Class RENVEVIAListBox
     End Get
   End Property
   Public Function RENVEVIAListcontains(Name As String, value As Integer) As Boolean
-    For Each Item As RENVEVIAListItem In RENVEVIAList
+    For Each Item As AFTListItem In RENVEVIAList
       If Item.Name = Name And Item.Value = value Then
         Return True
       End If
@@ -64,7 +64,7 @@ Public Class RENVEVIAListBox
     Return False
   End Function
   Public Function RENVEVIAListcontains(Name As String) As Boolean
-    For Each Item As RENVEVIAListItem In RENVEVIAList
+    For Each Item As AFTListItem In RENVEVIAList
       ' Finds only entries added by name alone (value -1). An entry with the same name but a
       ' real value does not count.
       If Item.Name = Name And Item.Value = -1 Then
@@ -75,25 +75,25 @@ Public Class RENVEVIAListBox
   End Function
 
   Public Sub RENVEVIAListAdd(Name As String, value As Integer)
-    RENVEVIAList.Add(New RENVEVIAListItem(Name, value))
+    RENVEVIAList.Add(New AFTListItem(Name, value))
   End Sub
   Public Sub RENVEVIAListAdd(Name As String)
     If RENVEVIAList Is Nothing Then
       Return
     Else
       ' -1 marks an entry added without a value, and RENVEVIAListcontains(Name) relies on it.
-      RENVEVIAList.Add(New RENVEVIAListItem(Name, -1))
+      RENVEVIAList.Add(New AFTListItem(Name, -1))
     End If
   End Sub
 
   Public Sub RENVEVIAListInsert(LineNum As Integer, Name As String, value As Integer)
-    RENVEVIAList.Insert(LineNum, New RENVEVIAListItem(Name, value))
+    RENVEVIAList.Insert(LineNum, New AFTListItem(Name, value))
     ' ResetBindings raises a full list reset, so the control rebuilds all rows after the insert.
     ' LineNum must be between 0 and the entry count.
     RENVEVIAList.ResetBindings()
   End Sub
   Public Sub RENVEVIAListInsert(LineNum As Integer, Name As String)
-    RENVEVIAList.Insert(LineNum, New RENVEVIAListItem(Name, -1))
+    RENVEVIAList.Insert(LineNum, New AFTListItem(Name, -1))
     RENVEVIAList.ResetBindings()
   End Sub
 
@@ -101,7 +101,7 @@ Public Class RENVEVIAListBox
   Public Function RENVEVIAListGetIndex(value As Integer) As Integer
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CType(Items(i), RENVEVIAListItem).Value = value Then
+      If CType(Items(i), AFTListItem).Value = value Then
         Return i
       End If
     Next
@@ -110,7 +110,7 @@ Public Class RENVEVIAListBox
   Public Function RENVEVIAListGetIndex(name As String) As Integer
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CType(Items(i), RENVEVIAListItem).Name = name Then
+      If CType(Items(i), AFTListItem).Name = name Then
         Return i
       End If
     Next
@@ -119,8 +119,8 @@ Public Class RENVEVIAListBox
   Public Function RENVEVIAListGetValue(name As String) As Integer
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(CType(Items(i), RENVEVIAListItem).Name).Trim() = CommonStrings.ToUpperRENVEVIA(name).Trim Then
-        Return CType(Items(i), RENVEVIAListItem).Value
+      If CommonStrings.ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim() = CommonStrings.ToUpperAFT(name).Trim Then
+        Return CType(Items(i), AFTListItem).Value
       End If
     Next
     Return -1
@@ -129,7 +129,7 @@ Public Class RENVEVIAListBox
     Try
       ' An out-of-range index returns -1, the same as an entry whose value is -1.
       If Index >= 0 And Index <= Items.Count - 1 Then
-        Return CType(Items(Index), RENVEVIAListItem).Value
+        Return CType(Items(Index), AFTListItem).Value
       End If
     Catch ex As Exception
     End Try
@@ -138,7 +138,7 @@ Public Class RENVEVIAListBox
   Public Function RENVEVIAListChangeNameText(ItemIndex As Integer, NewNameString As String) As Boolean
     Try
       If ItemIndex >= 0 And ItemIndex <= Items.Count - 1 Then
-        CType(Items(ItemIndex), RENVEVIAListItem).Name = NewNameString
+        CType(Items(ItemIndex), AFTListItem).Name = NewNameString
         ' Setting Name alone raises no list change. ResetItem tells the control that entry
         ' changed, so the new name is drawn. The Items index is used on the list, so both must
         ' be in the same order, which holds while the list is bound.
@@ -158,7 +158,7 @@ Public Class RENVEVIAListBox
 
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(name).Trim() = CommonStrings.ToUpperRENVEVIA(CType(Items(i), RENVEVIAListItem).Name).Trim() Then
+      If CommonStrings.ToUpperAFT(name).Trim() = CommonStrings.ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim() Then
         Me.SelectedItem = Items(i)
         Exit Sub
       End If
@@ -174,7 +174,7 @@ Public Class RENVEVIAListBox
 
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If value = CType(Items(i), RENVEVIAListItem).Value Then
+      If value = CType(Items(i), AFTListItem).Value Then
         Me.SelectedItem = Items(i)
         Exit Sub
       End If
@@ -189,7 +189,7 @@ Public Class RENVEVIAListBox
     Dim i As Integer
     ' Checks every selected entry, so this works with multiple selection.
     For i = 0 To SelectedItems.Count - 1
-      If CType(SelectedItems(i), RENVEVIAListItem).Value = Item1 Then
+      If CType(SelectedItems(i), AFTListItem).Value = Item1 Then
         Return True
       End If
     Next
@@ -199,7 +199,7 @@ Public Class RENVEVIAListBox
     Dim i As Integer
     Dim Found As Boolean = False
     For i = 0 To SelectedItems.Count - 1
-      If CType(SelectedItems(i), RENVEVIAListItem).Name = NewText Then
+      If CType(SelectedItems(i), AFTListItem).Name = NewText Then
         Found = True
         Exit For
       End If
@@ -213,7 +213,7 @@ Public Class RENVEVIAListBox
       If CType(Me, System.Windows.Forms.ListBox).SelectedIndex = -1 Then
         Return ""
       Else
-        Return CType(Me.SelectedItem, RENVEVIAListItem).Name.Trim
+        Return CType(Me.SelectedItem, AFTListItem).Name.Trim
       End If
     Catch ex As Exception
       Return ""
@@ -231,7 +231,7 @@ Public Class RENVEVIAListBox
       If CType(Me, System.Windows.Forms.ListBox).SelectedIndex = -1 Then
         Return 0
       Else
-        Return CType(Me.SelectedItem, RENVEVIAListItem).Value
+        Return CType(Me.SelectedItem, AFTListItem).Value
       End If
     Catch ex As Exception
       Return 0
@@ -244,12 +244,12 @@ Public Class RENVEVIAListBox
 
       ' The selected entries are copied first because removing from the bound list changes
       ' SelectedItems, and enumerating a collection while it changes fails.
-      Dim x As New List(Of RENVEVIAListItem)
-      For Each item As RENVEVIAListItem In SelectedItems
+      Dim x As New List(Of AFTListItem)
+      For Each item As AFTListItem In SelectedItems
         x.Add(item)
       Next
 
-      For Each item As RENVEVIAListItem In x
+      For Each item As AFTListItem In x
         RENVEVIAList.Remove(item)
       Next
 

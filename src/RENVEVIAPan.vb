@@ -12,8 +12,8 @@ Imports Northwoods.Go
 
     Public Sub New(ByVal view As GoView)
         MyBase.New(view)
-        Dim PanDefaultImage As Bitmap = My.Resources.renvevia16_hand
-        Dim PanClosedImage As Bitmap = My.Resources.renvevia16_handclosed
+        Dim PanDefaultImage As Bitmap = My.Resources.aft16_hand
+        Dim PanClosedImage As Bitmap = My.Resources.aft16_handclosed
         ' Pixels of this colour become transparent in both cursor images.
         PanDefaultImage.MakeTransparent(Color.FromArgb(255, 174, 201))
         PanClosedImage.MakeTransparent(Color.FromArgb(255, 174, 201))
@@ -33,7 +33,7 @@ Imports Northwoods.Go
     Public Overloads Overrides Sub DoMouseDown()
         Origin = New PointF(LastInput.MouseEventArgs.X, LastInput.MouseEventArgs.Y)
         View.Cursor = Me.panGrab
-        CType(View, RENVEVIADiagram).Scrolling = True
+        CType(View, AFTDiagram).Scrolling = True
         MyBase.DoMouseDown()
     End Sub
     Public Overloads Overrides Sub DoMouseMove()
@@ -51,12 +51,12 @@ Imports Northwoods.Go
             View.DocPosition = New PointF(View.DocPosition.X - newpoint.X / View.DocScale, View.DocPosition.Y - newpoint.Y / View.DocScale)
             ' Resetting the origin makes each move apply only its own delta.
             Origin = New PointF(LastInput.MouseEventArgs.X, LastInput.MouseEventArgs.Y)
-            CType(View, RENVEVIADiagram).Scrolling = True
+            CType(View, AFTDiagram).Scrolling = True
         End If
         MyBase.DoMouseMove()
     End Sub
     Public Overloads Overrides Sub DoMouseUp()
-        CType(View, RENVEVIADiagram).Scrolling = False
+        CType(View, AFTDiagram).Scrolling = False
 
     End Sub
 End Class

@@ -67,8 +67,8 @@ Imports Northwoods.Go
                 ' into a separate list because a collection cannot change while it is being
                 ' enumerated.
                 For Each TempObj As GoObject In col
-                    If TypeOf TempObj Is RENVEVIAView_Pipe Then
-                        Dim TempPipe As RENVEVIAView_Pipe = TempObj
+                    If TypeOf TempObj Is AFTView_Pipe Then
+                        Dim TempPipe As AFTView_Pipe = TempObj
 
                         If TempPipe.PipeIntersectsRectangle(Me.View.ConvertViewToDoc(MyBase.Box)) Then
 
@@ -106,24 +106,24 @@ Imports Northwoods.Go
         Dim AnnotationAllowSelect As New List(Of Boolean)
         For Each TempObj As GoObject In col
             'Annotations are kept from moving here, because moved annotations in a closed project changed positions after reopening the project
-            If TypeOf TempObj Is RENVEVIAView_Annotation Then
+            If TypeOf TempObj Is AFTView_Annotation Then
                 ' Graph annotations and other annotations are never selected together. Whichever
                 ' kind is already selected blocks the other kind by clearing its
                 ' WorkspaceAllowSelect flag.
-                If TypeOf TempObj Is RENVEVIAView_GraphAnnotation And NumAnnotationsSelected() > 0 Then
+                If TypeOf TempObj Is AFTView_GraphAnnotation And NumAnnotationsSelected() > 0 Then
                     'back up annotation
                     AnnotationAllowSelectList.Add(TempObj)
                     ' This list stays index-aligned with AnnotationAllowSelectList. Each saved
                     ' flag is restored after the base release.
-                    AnnotationAllowSelect.Add(DirectCast(TempObj, RENVEVIAView_Annotation).RENVEVIAAnnotation.WorkspaceAllowSelect)
+                    AnnotationAllowSelect.Add(DirectCast(TempObj, AFTView_Annotation).AFTAnnotation.WorkspaceAllowSelect)
                     'make annotation not moveable so it doesn't move
-                    DirectCast(TempObj, RENVEVIAView_Annotation).RENVEVIAAnnotation.WorkspaceAllowSelect = False
-                ElseIf NumGraphAnnotationsSelected() > 0 AndAlso Not TypeOf TempObj Is RENVEVIAView_GraphAnnotation Then
+                    DirectCast(TempObj, AFTView_Annotation).AFTAnnotation.WorkspaceAllowSelect = False
+                ElseIf NumGraphAnnotationsSelected() > 0 AndAlso Not TypeOf TempObj Is AFTView_GraphAnnotation Then
                     'back up annotation
                     AnnotationAllowSelectList.Add(TempObj)
-                    AnnotationAllowSelect.Add(DirectCast(TempObj, RENVEVIAView_Annotation).RENVEVIAAnnotation.WorkspaceAllowSelect)
+                    AnnotationAllowSelect.Add(DirectCast(TempObj, AFTView_Annotation).AFTAnnotation.WorkspaceAllowSelect)
                     'make annotation not moveable so it doesn't move
-                    DirectCast(TempObj, RENVEVIAView_Annotation).RENVEVIAAnnotation.WorkspaceAllowSelect = False
+                    DirectCast(TempObj, AFTView_Annotation).AFTAnnotation.WorkspaceAllowSelect = False
                 Else
                     Me.Selection.Add(TempObj)
                 End If
@@ -143,7 +143,7 @@ Imports Northwoods.Go
         Dim count As Integer = 0
         For Each TempObj As GoObject In AnnotationAllowSelectList
             ' Every flag cleared above must be put back, or that annotation stays unselectable.
-            DirectCast(TempObj, RENVEVIAView_Annotation).RENVEVIAAnnotation.WorkspaceAllowSelect = AnnotationAllowSelect(count)
+            DirectCast(TempObj, AFTView_Annotation).AFTAnnotation.WorkspaceAllowSelect = AnnotationAllowSelect(count)
             count += 1
         Next
 
@@ -164,9 +164,9 @@ Imports Northwoods.Go
                 If selobj.Contains(TempObj) Then
                     Me.Selection.Remove(TempObj)
 
-                    If TypeOf TempObj Is RENVEVIAView_Junction Then
-                        If selobj.Contains(CType(TempObj, RENVEVIAView_Junction).Image) Then
-                            Me.Selection.Remove(CType(TempObj, RENVEVIAView_Junction).Image)
+                    If TypeOf TempObj Is AFTView_Junction Then
+                        If selobj.Contains(CType(TempObj, AFTView_Junction).Image) Then
+                            Me.Selection.Remove(CType(TempObj, AFTView_Junction).Image)
                         End If
                     End If
                 Else

@@ -303,13 +303,13 @@ Public Class RENVEVIATableLayoutDropDown
         ' update text with all items whether they are selected or not
         If TypeOf Me.RENVEVIAListControl Is CheckedListBox Then
           Dim CList As RENVEVIACheckedListBox = CType(Me.RENVEVIAListControl, RENVEVIACheckedListBox)
-          For Each item As RENVEVIAListItem In CList.Items
+          For Each item As AFTListItem In CList.Items
             s &= item.Name & vbCrLf
             i += 1
           Next
         ElseIf TypeOf Me.RENVEVIAListControl Is ListBox Then
           Dim CList As RENVEVIAListBox = CType(Me.RENVEVIAListControl, RENVEVIAListBox)
-          For Each item As RENVEVIAListItem In CList.Items
+          For Each item As AFTListItem In CList.Items
             s &= item.Name & vbCrLf
             i += 1
           Next
@@ -325,13 +325,13 @@ Public Class RENVEVIATableLayoutDropDown
         ' update text with only selected items
         If TypeOf Me.RENVEVIAListControl Is CheckedListBox Then
           Dim CList As RENVEVIACheckedListBox = CType(Me.RENVEVIAListControl, RENVEVIACheckedListBox)
-          For Each item As RENVEVIAListItem In CList.CheckedItems
+          For Each item As AFTListItem In CList.CheckedItems
             s &= item.Name & vbCrLf
             i += 1
           Next
         ElseIf TypeOf Me.RENVEVIAListControl Is ListBox Then
           Dim CList As RENVEVIAListBox = CType(Me.RENVEVIAListControl, RENVEVIAListBox)
-          For Each item As RENVEVIAListItem In CList.SelectedItems
+          For Each item As AFTListItem In CList.SelectedItems
             s &= item.Name & vbCrLf
             i += 1
           Next

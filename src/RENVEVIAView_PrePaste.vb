@@ -4,7 +4,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
     Private timer As New Timer
     Private ColorOK As Color = Color.LightGreen, ColorBad As Color = Color.OrangeRed, ColorCurrent As Color = Color.LightGreen
     Private Boxes As New List(Of GoRectangle)
-    Private RENVEVIAView As RENVEVIADiagram
+    Private RENVEVIAView As AFTDiagram
     Friend DeltaX, DeltaY As Single
     Friend adjust As Single
     Private WithEvents btnOK As GoButton
@@ -19,24 +19,24 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
         Dim img As New GoImage
         Selectable = True : Movable = True : Resizable = False : Me.PickableBackground = True : Me.SkipsUndoManager = True : Me.Printable = False
 
-        RENVEVIAView = DirectCast(Selection.View, RENVEVIADiagram)
-        RENVEVIAView.RENVEVIABoundsCompute(True)
-        Dim fullbounds As RENVEVIABounds = RENVEVIAView.RENVEVIABoundsSelectedAll
+        RENVEVIAView = DirectCast(Selection.View, AFTDiagram)
+        RENVEVIAView.AFTBoundsCompute(True)
+        Dim fullbounds As AFTBounds = RENVEVIAView.AFTBoundsSelectedAll
 
         adjust = Selection.View.GridCellSize.Width / 16
         If ComponentData.WorkspacePref.PipeDrawMode = ComponentData.PipeDrawModeEnum.Isometric Then
 
             Dim srcpt As PointF, foundpipe As Boolean = False
             For Each thing In Selection
-                If TypeOf thing Is RENVEVIAView_Pipe Then
-                    srcpt = DirectCast(DirectCast(thing, RENVEVIAView_Pipe).RealLink, GoStroke).GetPoint(0)
+                If TypeOf thing Is AFTView_Pipe Then
+                    srcpt = DirectCast(DirectCast(thing, AFTView_Pipe).RealLink, GoStroke).GetPoint(0)
                     foundpipe = True
                     Exit For
-                ElseIf TypeOf thing Is RENVEVIADiagramImage Then
-                    srcpt = DirectCast(thing, RENVEVIADiagramImage).Center
+                ElseIf TypeOf thing Is AFTDiagramImage Then
+                    srcpt = DirectCast(thing, AFTDiagramImage).Center
                     Exit For
-                ElseIf TypeOf thing Is RENVEVIAView_Annotation Or TypeOf thing Is Graphics.RENVEVIAView_GraphAnnotation Then
-                    srcpt = DirectCast(thing, RENVEVIAView_Annotation).Center
+                ElseIf TypeOf thing Is AFTView_Annotation Or TypeOf thing Is Graphics.AFTView_GraphAnnotation Then
+                    srcpt = DirectCast(thing, AFTView_Annotation).Center
                     Exit For
                 End If
             Next
@@ -77,14 +77,14 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
         For Each thing In Selection
             ' Pipe labels are hidden before GetBitmapFromCollection so they stay out of the
             ' preview image, and they are shown again right after it.
-            If TypeOf thing Is RENVEVIAView_Pipe Then DirectCast(thing, RENVEVIAView_Pipe).RENVEVIALabel.Visible = False
+            If TypeOf thing Is AFTView_Pipe Then DirectCast(thing, AFTView_Pipe).AFTLabel.Visible = False
 
             ' Outline elem images that extend above copy rect by boxes
             ' Go back and make them invisible during the process
-            If TypeOf thing Is RENVEVIADiagramImage Then
+            If TypeOf thing Is AFTDiagramImage Then
 
                 Dim goRect As New GoRectangle
-                Dim jctImage As RENVEVIADiagramImage = DirectCast(thing, RENVEVIADiagramImage)
+                Dim jctImage As AFTDiagramImage = DirectCast(thing, AFTDiagramImage)
                 Dim pt As PointF = jctImage.Center
                 goRect.BrushColor = Color.Olive
                 goRect.AutoRescales = False
@@ -105,7 +105,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
 
         ' Set pipe labels visible again
         For Each thing In Selection
-            If TypeOf thing Is RENVEVIAView_Pipe Then DirectCast(thing, RENVEVIAView_Pipe).RENVEVIALabel.Visible = True
+            If TypeOf thing Is AFTView_Pipe Then DirectCast(thing, AFTView_Pipe).AFTLabel.Visible = True
         Next
 
         ' The top-left pixel is taken as the background colour. Every pixel of that colour becomes
@@ -177,7 +177,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
         ' A location outside the visible document area is pulled to the view's top-left corner.
         If Not drawingBounds.Contains(Location) Then DoMove(RENVEVIAView, Location, drawingBounds.Location)
 
-        If RENVEVIAView.RENVEVIASnaptoGrid Then
+        If RENVEVIAView.AFTSnapToGrid Then
             ' Snapping runs last, so even a clamped location ends on the grid.
             DoMove(RENVEVIAView, Location, RENVEVIAView.Grid.SnapPoint(Location, Me, RENVEVIAView))
         End If
@@ -217,7 +217,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
         Dim bad As Boolean
         Dim PickList As GoCollection = RENVEVIAView.PickObjectsInRectangle(True, True, Bounds, GoPickInRectangleStyle.GoPickTouchesRect, Nothing, 10000)
         For Each obj In PickList
-            If TypeOf obj Is RENVEVIAView_Junction Then
+            If TypeOf obj Is AFTView_Junction Then
                 Dim r As RectangleF
                 For Each Box In Boxes
                     ' Use box.bounds rather than bounds, because of bounds call years ago in RENVEVIABoundsCompute()
@@ -229,7 +229,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
 
                     ' One box overlapping any junction image is enough to mark the paste bad. This
                     ' Exit For leaves only the box loop.
-                    If r.IntersectsWith(DirectCast(obj, RENVEVIAView_Junction).Image.Bounds) Then
+                    If r.IntersectsWith(DirectCast(obj, AFTView_Junction).Image.Bounds) Then
                         bad = True : Exit For
                     End If
                 Next

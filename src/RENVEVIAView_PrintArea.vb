@@ -4,13 +4,13 @@ Imports Northwoods.Go
 ''' AutoSize turns False the first time the user resizes the frame.
 ''' </summary>
 Public Class RENVEVIAView_PrintArea : Inherits GoNode
-    Private RENVEVIAView As RENVEVIADiagram
+    Private RENVEVIAView As AFTDiagram
     Private MoveHandle As MoveHandleObj
     Friend Event LocationChanged(loc As PointF)
     Private MoveResize As Boolean = False
     Friend Property AutoSize As Boolean = True
     Private borderpen As New Pen(Brushes.Purple, 4)
-    Public Sub New(V As RENVEVIADiagram)
+    Public Sub New(V As AFTDiagram)
         RENVEVIAView = V
         Selectable = False : Movable = False
         Resizable = True

@@ -82,11 +82,11 @@ Partial Friend Class ReliefValve
 
     End Function
 
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
 
         With LocalList
-            For Cnt As Integer = 0 To .AFTList.Count - 1
-                .SetItemChecked(Cnt, JctTypeMDParamIsSelected(LocalList.AFTList(Cnt).Value))
+            For Cnt As Integer = 0 To .RENVEVIAList.Count - 1
+                .SetItemChecked(Cnt, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(Cnt).Value))
             Next
         End With
 

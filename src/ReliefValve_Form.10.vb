@@ -7,7 +7,7 @@ Partial Friend Class ReliefValve_Form
     Implements iSpecWinCurveData
     Implements iFillingDraining
 
-    Public WithEvents LST_Undefined As CodeBase.AFTListBox
+    Public WithEvents LST_Undefined As CodeBase.RENVEVIAListBox
     Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
 
     ''' <summary>
@@ -94,7 +94,7 @@ Partial Friend Class ReliefValve_Form
 
         If Me.OPT_AreaSource_API526.Checked Then
             RV.CdADataSource = effectiveorfareaSourceEnum.API526
-            RV.API526Designation = CType(Me.CMB_API526Designation.AFTListSelectedValue, api526DesignationEnum)
+            RV.API526Designation = CType(Me.CMB_API526Designation.RENVEVIAListSelectedValue, api526DesignationEnum)
         ElseIf Me.OPT_AreaSource_User.Checked Then
             RV.CdADataSource = effectiveorfareaSourceEnum.UserSpecified
             ' A user-specified area stores designation -1 so no earlier API526 designation stays
@@ -264,16 +264,16 @@ Partial Friend Class ReliefValve_Form
             RV.OverPressureUnits = "None"
         End If
 
-        RV.PresetProfileType = Me.LST_Profiles.AFTListSelectedValue
+        RV.PresetProfileType = Me.LST_Profiles.RENVEVIAListSelectedValue
 
         'Remote Sensing
         RV.UseRemoteSensing = Me.CHK_RemoteSensing.Checked
         ' A negative selection means no pipe and stores 0. Otherwise the selection indexes
         ' PipeObj, and the pipe's Number is stored rather than the index.
-        If Me.CMB_RemotePipe.AFTListSelectedValue < 0 Then
+        If Me.CMB_RemotePipe.RENVEVIAListSelectedValue < 0 Then
             RV.RemotePipeNumber = 0
         Else
-            RV.RemotePipeNumber = PipeObj(Me.CMB_RemotePipe.AFTListSelectedValue).Number
+            RV.RemotePipeNumber = PipeObj(Me.CMB_RemotePipe.RENVEVIAListSelectedValue).Number
         End If
 
         If Me.OPT_RemoteInlet.Checked Then
@@ -311,7 +311,7 @@ Partial Friend Class ReliefValve_Form
 
         'Base Area Calculations
         RV.BaseAreaUnits = "None"
-        RV.BaseAreaType = Me.CMB_BaseAreaType.AFTListSelectedValue
+        RV.BaseAreaType = Me.CMB_BaseAreaType.RENVEVIAListSelectedValue
         ' No selection (negative) falls back to type 0. Only types 2 and above take the user base
         ' area; lower types store 0 and "None".
         If RV.BaseAreaType < 0 Then RV.BaseAreaType = 0

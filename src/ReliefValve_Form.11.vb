@@ -203,7 +203,7 @@ Partial Friend Class ReliefValve_Form
         ' Set the tabs for the cost list box
         Dim TAB_vals(0) As Integer
         TAB_vals(0) = 50
-        Dim Rtn As Integer = SetTabStopsInAFTListBox(LST_CostsInfo, TAB_vals)
+        Dim Rtn As Integer = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, TAB_vals)
 
         ' At this complexity level the sizing tab is hidden even if the branch above turned it
         ' into a cost tab.

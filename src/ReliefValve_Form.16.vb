@@ -455,7 +455,7 @@ Partial Friend Class ReliefValve_Form
         Dim DAInUse As Boolean
 
         If e.Index >= 0 Then
-            DA_SetID = CInt(DirectCast(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value)
+            DA_SetID = CInt(DirectCast(LST_DesignAlerts.Items(e.Index), AFTListItem).Value)
             ' ItemCheck fires before the check state changes, so the new state is read from
             ' e.NewValue, not from the list.
             DAInUse = (e.NewValue <> 0)

@@ -38,7 +38,7 @@ Partial Class ReliefValve_Form
             ' Get_API526_DesignationText and Get_API526_EffOrfDiameter are both looked up by that
             ' index.
             For Designation As Integer = 0 To 13
-                .AFTListAdd(Get_API526_DesignationText(Designation), Designation)
+                .RENVEVIAListAdd(Get_API526_DesignationText(Designation), Designation)
             Next
             .BindEnd()
             .SelectedIndex = 0
@@ -46,7 +46,7 @@ Partial Class ReliefValve_Form
 
         ' FormatNumber with three decimals and TriState.False for the leading digit, so 0.5 would
         ' show as ".500".
-        TXT_OrificeEffArea.Text = FormatNumber(CStr(Get_API526_EffOrfDiameter(CMB_API526Designation.AFTListSelectedValue)), 3, TriState.False)
+        TXT_OrificeEffArea.Text = FormatNumber(CStr(Get_API526_EffOrfDiameter(CMB_API526Designation.RENVEVIAListSelectedValue)), 3, TriState.False)
         Load_Area_Units(CMB_OrificeEffArea_Units)
         OPT_AreaSource_API526.Checked = True
 
@@ -89,7 +89,7 @@ Partial Class ReliefValve_Form
             ' The user path offers the full unit list with the preferred unit selected, while the
             ' API526 path offers only inches2.
             LoadUnitsInCombo(CMB_OrificeEffArea_Units, 1)
-            CMB_OrificeEffArea_Units.AFTListSetSelectedItem(CMB_OrificeEffArea_Units.AFTListGetValue(ComponentData.ParameterData.PreferredUnits(1)), True)
+            CMB_OrificeEffArea_Units.RENVEVIAListSetSelectedItem(CMB_OrificeEffArea_Units.RENVEVIAListGetValue(ComponentData.ParameterData.PreferredUnits(1)), True)
             'load the area in entered units. 
             TXT_OrificeEffArea.Text = ""
             'not automatically loading area here
@@ -101,10 +101,10 @@ Partial Class ReliefValve_Form
     Private Sub CMB_API526Designation_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_API526Designation.SelectedIndexChanged
         ' A negative selected value means no designation is chosen, so the area is blanked and CdA
         ' becomes "Undefined".
-        If CMB_API526Designation.AFTListSelectedValue < 0 Then
+        If CMB_API526Designation.RENVEVIAListSelectedValue < 0 Then
             TXT_OrificeEffArea.Text = ""
         Else
-            TXT_OrificeEffArea.Text = FormatNumber(CStr(Get_API526_EffOrfDiameter(CMB_API526Designation.AFTListSelectedValue)), 3, TriState.False)
+            TXT_OrificeEffArea.Text = FormatNumber(CStr(Get_API526_EffOrfDiameter(CMB_API526Designation.RENVEVIAListSelectedValue)), 3, TriState.False)
             'the value of area here is always entered in "inches". thus a default combo having Inches2 will be selected when a selection is made.
         End If
         UpdateCdAValue()
@@ -131,7 +131,7 @@ Partial Class ReliefValve_Form
         With CMB_API526Designation
             .BindStart()
             For Designation As Integer = 0 To 13
-                .AFTListAdd(Get_API526_DesignationText(Designation), Designation)
+                .RENVEVIAListAdd(Get_API526_DesignationText(Designation), Designation)
             Next
             .BindEnd()
             .SelectedIndex = 0
@@ -141,15 +141,15 @@ Partial Class ReliefValve_Form
         With CMB_OrificeEffArea_Units
             .BindStart()
             ' Only inches2 is offered because standard orifice areas are always entered in inches.
-            .AFTListAdd(DisplayUnit, "inches2", 0)
+            .RENVEVIAListAdd(DisplayUnit, "inches2", 0)
             .BindEnd()
-            .AFTListSetSelectedItem(CMB_OrificeEffArea_Units.AFTListGetValue("inches2"), True)
+            .RENVEVIAListSetSelectedItem(CMB_OrificeEffArea_Units.RENVEVIAListGetValue("inches2"), True)
         End With
 
         TXT_OrificeEffArea.Text = ""
 
         'put default orifice area into effective area text box.
-        TXT_OrificeEffArea.Text = FormatNumber(CStr(Get_API526_EffOrfDiameter(CMB_API526Designation.AFTListSelectedValue)), 3, TriState.False)
+        TXT_OrificeEffArea.Text = FormatNumber(CStr(Get_API526_EffOrfDiameter(CMB_API526Designation.RENVEVIAListSelectedValue)), 3, TriState.False)
         UpdateCdAValue()
         ToggleHighlightTwice()
     End Sub
@@ -456,7 +456,7 @@ Partial Class ReliefValve_Form
     ''' both True; the Enabled states are set on every call.
     ''' </summary>
     Private Sub SetOpeningClosingRadiobuttonEnabledStates(ByVal ChangeOpenCloseStates As Boolean) 'This is used by PV types
-        Select Case LST_Profiles.AFTListSelectedValue
+        Select Case LST_Profiles.RENVEVIAListSelectedValue
             Case 0
                 'Set initial states of controls
                 If ChangeOpenCloseStates = True And SetProfileDefaultSettings = True Then

@@ -178,7 +178,7 @@ Partial Friend Class ReliefValve_Form
             ' With Top = 40 and Height = 24 it starts at 40 + (24 - 16) / 2 = 44, so the 16 px
             ' image is centred.
             Dim DrawRectangle As New Rectangle(New Point(y, x), ImageSize)
-            e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, DrawRectangle)
+            e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
         End If
     End Sub
 
@@ -205,7 +205,7 @@ Partial Friend Class ReliefValve_Form
                 'Create the cell background
                 e.DrawCell()
                 'Draw the error message icon
-                e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, DrawRectangle)
+                e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
                 Exit Sub 'Not a number
             End If
             ' The range check takes a TextBox, so each cell value is copied into TXT_CheckCvXt
@@ -235,7 +235,7 @@ Partial Friend Class ReliefValve_Form
                 'Create the cell background
                 e.DrawCell()
                 'Draw the error message icon
-                e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, DrawRectangle)
+                e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
             End If
         End If
     End Sub
@@ -400,7 +400,7 @@ Partial Friend Class ReliefValve_Form
         If Not String.IsNullOrEmpty(val) Then
             If Not IsNumeric(val) Then
                 e.DrawCell()
-                e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, DrawRectangle)
+                e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
                 Exit Sub 'Not a number
             End If
 
@@ -410,11 +410,11 @@ Partial Friend Class ReliefValve_Form
                     If sender.Rows = 3 Then Exit Sub 'Only one row
                     If CSng(val) >= CSng(sender.TextMatrix(e.Row, 0)) Then
                         e.DrawCell()
-                        e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, DrawRectangle)
+                        e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
                     Else
                         If CSng(val) <= 0 Then
                             e.DrawCell()
-                            e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, DrawRectangle)
+                            e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
                         End If
                     End If
                 ' Column 2 holds closing rates and column 3 opening rates. Both must be above 0.
@@ -422,13 +422,13 @@ Partial Friend Class ReliefValve_Form
                     'Check for rates less than or equal to 0
                     If CSng(val) <= 0 Then
                         e.DrawCell()
-                        e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, DrawRectangle)
+                        e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
                     End If
                 Case 3
                     'Check for rates less than or equal to 0
                     If CSng(val) <= 0 Then
                         e.DrawCell()
-                        e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, DrawRectangle)
+                        e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
                     End If
             End Select
         End If

@@ -3,11 +3,6 @@ Partial Friend Class ReliefValve_Form
     Implements Junction_Mod.iCommonJunctionForm, Junction_Mod.iSpecWinCurveData, Junction_Mod.iSpecWinOptimization, Junction_Mod.iFillingDraining
 
     Dim IsLoadingUnits As Boolean = False
-    ''' <summary>
-    ''' Both flags start False when the form is created.
-    ''' </summary>
-    Public RENVEVIAComboBoxesInitialized As Boolean = False
-    Public RENVEVIAListBoxesInitialized As Boolean = False
 
     ''' <summary>
     ''' The field initializer runs when the form is constructed, so this holds ModelSavedFlag as it

@@ -35,7 +35,6 @@ Partial Class ReliefValve_Form
     Public WithEvents CMB_FillingDrainingGasTemperatureUnits As SelteVel
     Public WithEvents TXT_FillingDrainingGasCdA As TextBox
     Public WithEvents CMB_FillingDrainingGasCdAUnits As SelteVel
-    Private Property IsLoadingUnits As Boolean
 
     ''' <summary>
     ''' Shared code calls setup through the interface. This member only forwards to
@@ -172,17 +171,6 @@ Partial Class ReliefValve_Form
     Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' Unlike its neighbours, this member implements iSpecWinCurveData rather than
-    ''' iCommonJunctionForm, so curve-data code reaches FormJctObj only through this property. It is
-    ''' read-only, so that code cannot swap the object for another.
-    ''' </summary>
-    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements Junction_Mod.iSpecWinCurveData.cFormJctObj
-        Get
-            Return FormJctObj
         End Get
     End Property
 

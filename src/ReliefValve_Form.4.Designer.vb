@@ -96,7 +96,7 @@ Partial Friend Class ReliefValve_Form
 		Me.TAB_Curve = New CodeBase.RENVEVIATab
 		Me.TAB_Curve_LossMultipliers = New CodeBase.RENVEVIATabPage
 		Me.Panel3 = New System.Windows.Forms.Panel
-		Me.BTN_EditLossGrid = New CodeBase.RENVEVIAButtonSplit
+		Me.BTN_EditLossGrid = New CodeBase.AFTButtonSplit
 		Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(components)
 		Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
 		Me.mClear = New System.Windows.Forms.ToolStripMenuItem
@@ -199,12 +199,12 @@ Partial Friend Class ReliefValve_Form
 		Me.TAB_TransientData = New CodeBase.RENVEVIATab
 		Me.TAB_TransientData_OpeningTransient = New CodeBase.RENVEVIATabPage
 		Me.FRM_TransientTab_OpeningTransient = New System.Windows.Forms.Panel
-		Me.BTN_EditTransGrid_OpeningTransient = New CodeBase.RENVEVIAButtonSplit
+		Me.BTN_EditTransGrid_OpeningTransient = New CodeBase.AFTButtonSplit
 		Me.BTN_ShowGraph_OpeningTransient = New System.Windows.Forms.Button
 		Me.GRD_TransientData_OpeningTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.TAB_TransientData_ClosingTransient = New CodeBase.RENVEVIATabPage
 		Me.FRM_TransientTab_ClosingTransient = New System.Windows.Forms.Panel
-		Me.BTN_EditTransGrid_ClosingTransient = New CodeBase.RENVEVIAButtonSplit
+		Me.BTN_EditTransGrid_ClosingTransient = New CodeBase.AFTButtonSplit
 		Me.BTN_ShowGraph_ClosingTransient = New System.Windows.Forms.Button
 		Me.GRD_TransientData_ClosingTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.TAB_Optional = New CodeBase.RENVEVIATabPage
@@ -219,7 +219,7 @@ Partial Friend Class ReliefValve_Form
 		Me.CMB_FillingDrainingGasCdAUnits = New CodeBase.SelteVel
 		Me.LBL_LayersInfoHelp = New System.Windows.Forms.LinkLabel
 		Me.FRM_Cv_Xt = New System.Windows.Forms.GroupBox
-		Me.BTN_EditPctOpenGrid = New CodeBase.RENVEVIAButtonSplit
+		Me.BTN_EditPctOpenGrid = New CodeBase.AFTButtonSplit
 		Me.BTN_ShowCVOpenPctGraph = New System.Windows.Forms.Button
 		Me.TXT_CheckCvXt = New System.Windows.Forms.TextBox
 		Me.GRD_Cv_Xt = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -517,7 +517,7 @@ Partial Friend Class ReliefValve_Form
 		Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+		Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
 		Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Jump.Location = New System.Drawing.Point(617, 62)
 		Me.BTN_Jump.Name = "BTN_Jump"
@@ -530,7 +530,7 @@ Partial Friend Class ReliefValve_Form
 		Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(617, 6)
 		Me.BTN_OK.Name = "BTN_OK"
@@ -544,7 +544,7 @@ Partial Friend Class ReliefValve_Form
 		Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(617, 34)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -557,7 +557,7 @@ Partial Friend Class ReliefValve_Form
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(617, 90)
 		Me.BTN_Help.Name = "BTN_Help"

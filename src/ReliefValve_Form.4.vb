@@ -53,7 +53,7 @@ Partial Friend Class ReliefValve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return CMB_BaseAreaType
         End Get
@@ -109,7 +109,7 @@ Partial Friend Class ReliefValve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cGRA_Curve As AFTGraph Implements iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve As RENVEVIAGraph Implements iSpecWinCurveData.cGRA_Curve
         Get
             cGRA_Curve = GRA_Curve
         End Get

@@ -420,7 +420,7 @@ Partial Class ReliefValve_Form
         'BTN_EditLossGrid
         '
         Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditLossGrid.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditLossGrid.Image = Global.CodeBase.My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditLossGrid.Location = New System.Drawing.Point(254, 156)
         Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"
@@ -440,14 +440,14 @@ Partial Class ReliefValve_Form
         '
         'mPaste
         '
-        Me.mPaste.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = Global.CodeBase.My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(349, 26)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = Global.CodeBase.My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(349, 26)
         Me.mClear.Text = "Clear All Data"
@@ -460,7 +460,7 @@ Partial Class ReliefValve_Form
         '
         'mCopy
         '
-        Me.mCopy.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = Global.CodeBase.My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(349, 26)
         Me.mCopy.Text = "C&opy to Clipboard"

@@ -8,7 +8,7 @@ Partial Class ReliefValve_Form
 	Implements iCommonJunctionForm, iSpecWinCurveData, iSpecWinOptimization, iFillingDraining
 
 #Region "Class Objects Declarations"
-	Public WithEvents TAB_Specs As AFTTab
+	Public WithEvents TAB_Specs As RENVEVIATab
 	Public WithEvents OPT_Loss_KvConstant As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_Loss_CvConstant As System.Windows.Forms.RadioButton
@@ -113,7 +113,7 @@ Partial Class ReliefValve_Form
 				End If
 
 				' Only list values 2 and 3 highlight the user base area box.
-				Select Case CMB_BaseAreaType.AFTListSelectedValue()
+				Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue()
 					Case 2, 3
 						TXT_UserBaseArea.BackColor = EditColor
 					Case Else
@@ -291,14 +291,14 @@ Partial Class ReliefValve_Form
 			' The profile adds are bracketed by BindStart and BindEnd. The selection is made after
 			' BindEnd, so it is applied to the finished list.
 			.BindStart()
-			.AFTListAdd("General", 0)
-			.AFTListAdd("Passive", 1)
-			.AFTListAdd("Pilot Operated", 2)
-			.AFTListAdd("Rupture Disk", 3)
-			.AFTListAdd("Surge Anticipator", 4)
+			.RENVEVIAListAdd("General", 0)
+			.RENVEVIAListAdd("Passive", 1)
+			.RENVEVIAListAdd("Pilot Operated", 2)
+			.RENVEVIAListAdd("Rupture Disk", 3)
+			.RENVEVIAListAdd("Surge Anticipator", 4)
 			.BindEnd()
 			' General is the default profile.
-			.AFTListSetSelectedItem("General", True)
+			.RENVEVIAListSetSelectedItem("General", True)
 		End With
 
 		SetTabIconImages()

@@ -12,7 +12,7 @@ Partial Class ReliefValve_Form
 
 #Region "  -------------------------- CONTROLS --------------------------------  "
     Public WithEvents LBL_JctNumber As Label
-    Public WithEvents CMB_RemotePipe As AFTComboBox
+    Public WithEvents CMB_RemotePipe As RENVEVIAComboBox
     Public WithEvents CMB_BlowdownPressureUnits As SelteVel
     Public WithEvents CMB_OverpressureUnits As SelteVel
 #End Region
@@ -58,7 +58,7 @@ Partial Class ReliefValve_Form
                     ElseIf OPT_Loss_CdAConstant.Checked Then
                         ' The area caption copies the unit currently selected in the orifice area
                         ' combo.
-                        .TextMatrix(0, 2) = "Area" + vbCrLf + "(" & CMB_OrificeEffArea_Units.AFTListSelectedNameDisplayText & ")"
+                        .TextMatrix(0, 2) = "Area" + vbCrLf + "(" & CMB_OrificeEffArea_Units.RENVEVIAListSelectedNameDisplayText & ")"
                     End If
                 Else  '  relative
                     If OPT_Loss_CvConstant.Checked Or OPT_Loss_CvVariable.Checked Then
@@ -193,7 +193,7 @@ Partial Class ReliefValve_Form
         If ParentIndex > 0 Then
             ' The parent entry goes first in the list. Clearing the selection keeps it from being
             ' applied just because it was inserted.
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ParentIndex)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ParentIndex)
             CMB_SameAs.SelectedIndex = -1
         End If
 

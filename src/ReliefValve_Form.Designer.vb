@@ -19,17 +19,17 @@ Partial Class ReliefValve_Form
     Public WithEvents TXT_Check As TextBox
     Public WithEvents BTN_ScaleMultiplier As Button
     Public WithEvents BTN_GetNominalID As Button
-    Public WithEvents TAB_Curve_LossMultipliers As AFTTabPage
+    Public WithEvents TAB_Curve_LossMultipliers As RENVEVIATabPage
     Public WithEvents LBL_MaxXValue As Label
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
     Public WithEvents IMG_Equation As PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
-    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
+    Public WithEvents TAB_Curve As RENVEVIATab
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_ValveModel As AFTTabPage
+    Public WithEvents TAB_ValveModel As RENVEVIATabPage
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
@@ -38,6 +38,6 @@ Partial Class ReliefValve_Form
     Public WithEvents BTN_ShowGraph_OpeningTransient As System.Windows.Forms.Button
     Public WithEvents GRD_TransientData_OpeningTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_OpeningTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_OpeningTransient As AFTTabPage
+    Public WithEvents TAB_TransientData_OpeningTransient As RENVEVIATabPage
     Public WithEvents BTN_ShowGraph_ClosingTransient As System.Windows.Forms.Button
 End Class

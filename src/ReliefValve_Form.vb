@@ -1,4 +1,4 @@
-Imports Junction_Mod
+Imports CodeBase.Junction_Mod
 Imports DevExpress.Utils
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -25,9 +25,9 @@ Partial Friend Class ReliefValve_Form
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
-    Friend WithEvents GRA_Curve As AFTGraph
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
     Friend WithEvents BTN_ClearText As System.Windows.Forms.Button
-    Friend WithEvents TAB_LossModel As AFTTabPage
+    Friend WithEvents TAB_LossModel As RENVEVIATabPage
     Friend WithEvents FRM_ValveSetpoints As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_ExitPressure As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_RemoteSensing As System.Windows.Forms.GroupBox

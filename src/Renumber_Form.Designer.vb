@@ -17,7 +17,7 @@ Partial Class Renumber_Form
     Private components As System.ComponentModel.IContainer
 
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents CMB_Increment As AFTComboBox
+    Public WithEvents CMB_Increment As RENVEVIAComboBox
     Public WithEvents CHK_Force As System.Windows.Forms.CheckBox
     Public WithEvents TXT_StartNum As System.Windows.Forms.TextBox
     Public WithEvents OPT_StartWith_Number As System.Windows.Forms.RadioButton
@@ -38,7 +38,7 @@ Partial Class Renumber_Form
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-        Me.CMB_Increment = New CodeBase.AFTComboBox()
+        Me.CMB_Increment = New CodeBase.RENVEVIAComboBox()
         Me.CHK_Force = New System.Windows.Forms.CheckBox()
         Me.FRM_StartWith = New System.Windows.Forms.GroupBox()
         Me.TXT_StartNum = New System.Windows.Forms.TextBox()

@@ -286,15 +286,15 @@ Friend Class Renumber_Form
 
         With CMB_Increment
             .BindStart()
-            .AFTListAdd("1", -1)
-            .AFTListAdd("2", -1)
-            .AFTListAdd("5", -1)
-            .AFTListAdd("10", -1)
-            .AFTListAdd("20", -1)
-            .AFTListAdd("25", -1)
-            .AFTListAdd("50", -1)
-            .AFTListAdd("100", -1)
-            .AFTListAdd("200", -1)
+            .RENVEVIAListAdd("1", -1)
+            .RENVEVIAListAdd("2", -1)
+            .RENVEVIAListAdd("5", -1)
+            .RENVEVIAListAdd("10", -1)
+            .RENVEVIAListAdd("20", -1)
+            .RENVEVIAListAdd("25", -1)
+            .RENVEVIAListAdd("50", -1)
+            .RENVEVIAListAdd("100", -1)
+            .RENVEVIAListAdd("200", -1)
             ' The increment defaults to 1.
             .Text = "1"
             .BindEnd()

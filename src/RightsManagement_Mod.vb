@@ -323,7 +323,7 @@ Module RightsManagement_Mod
                 Dim TempMessage As New StringBuilder
                 TempMessage.AppendLine("Could not find the folder where the Chempak data files are located.")
                 TempMessage.AppendLine()
-                TempMessage.Append("Please specify a the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(RENVEVIAAppName).AppendLine(".")
+                TempMessage.Append("Please specify a the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(AFTAppName).AppendLine(".")
                 Call ShowMessage(TempMessage)
                 ChempakStatus = 0
                 If GeneralDebugFlag = gendebugEnum.gendebugCPLoad Then Call WriteDebugLineToFile("TempMessage = " & TempMessage.ToString, 0, "", 8)
@@ -342,7 +342,7 @@ Module RightsManagement_Mod
                         TempMessage.Clear()
                         TempMessage.AppendLine("Could not find the folder where the Chempak data files are located.")
                         TempMessage.AppendLine()
-                        TempMessage.Append("Please specify the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(RENVEVIAAppName).AppendLine(".")
+                        TempMessage.Append("Please specify the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(AFTAppName).AppendLine(".")
                         Call ShowMessage(TempMessage)
                         ChempakStatus = 0
                         Exit Sub
@@ -357,7 +357,7 @@ Module RightsManagement_Mod
                     TempMessage.Clear()
                     TempMessage.AppendLine("Could not find the folder where the Chempak data files are located.")
                     TempMessage.AppendLine()
-                    TempMessage.Append("Please specify the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(RENVEVIAAppName).AppendLine(".")
+                    TempMessage.Append("Please specify the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(AFTAppName).AppendLine(".")
                     Call ShowMessage(TempMessage)
                     ChempakStatus = 0
                     Exit Sub
@@ -366,7 +366,7 @@ Module RightsManagement_Mod
                 Dim TempMessage As New StringBuilder
                 TempMessage.AppendLine("Could not find the Chempak version file where the Chempak data files are located.")
                 TempMessage.AppendLine()
-                TempMessage.Append("Please specify the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(RENVEVIAAppName).AppendLine(".")
+                TempMessage.Append("Please specify the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(AFTAppName).AppendLine(".")
                 Call ShowMessage(TempMessage)
                 ChempakStatus = 0
                 If GeneralDebugFlag = gendebugEnum.gendebugCPLoad Then Call WriteDebugLineToFile("TempMessage = " & TempMessage.ToString, 0, "", 8)
@@ -376,7 +376,7 @@ Module RightsManagement_Mod
             Dim TempMessage As New StringBuilder
             TempMessage.AppendLine("There was an error finding the folder where the Chempak data files are located.")
             TempMessage.AppendLine()
-            TempMessage.Append("Please specify the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(RENVEVIAAppName).AppendLine(".")
+            TempMessage.Append("Please specify the folder in the 'control.renvevia' file under the 'ChempakDataPath' keyword and restart ").Append(AFTAppName).AppendLine(".")
             Call ShowMessage(ex, , TempMessage.ToString)
             ChempakStatus = 0
             If GeneralDebugFlag = gendebugEnum.gendebugCPLoad Then Call WriteDebugLineToFile("TempMessage = " & TempMessage.ToString, 0, "", 8)
@@ -424,7 +424,7 @@ Module RightsManagement_Mod
         Dim elStatus As String
         Dim KeyStatus As cccheckEnum
         Dim KeyError As Integer
-        Dim KeyType As renveviaHASPKeyType
+        Dim KeyType As aftHASPKeyType
         Dim State As Integer
         Dim Count As Integer
         Dim ProtectMode As protectmodeEnum
@@ -470,7 +470,7 @@ StartOver:
         ' ChempakProtectionCheckType limits which sources are tried. NoProtection tries them all.
         If ChempakProtectionCheckType = protectmodeEnum.protectmodeNoProtection Or ChempakProtectionCheckType = protectmodeEnum.protectmodeUSBKey Then 'Check current setting first
             If (ChempakProtectionMode = protectmodeEnum.protectmodeUSBKey Or ChempakProtectionMode = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then
-                LogIntoUSBKey(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumChempakData, UsbKeyMessage, KeyStatus, KeyError, KeyType, State, Count, GetKeyInfo)
+                LogIntoUSBKey(CheckType, aftHASPProdNumEnum.aftHASPProdNumChempakData, UsbKeyMessage, KeyStatus, KeyError, KeyType, State, Count, GetKeyInfo)
                 If KeyStatus = cccheckEnum.cccheckTokenFound Then ProtectMode = protectmodeEnum.protectmodeUSBKey
             End If
         End If
@@ -492,7 +492,7 @@ StartOver:
             ' A separate Chempak eLicense checkout runs only when no such feature was found.
             If Not elChempakAllowed Then
                 If (ChempakProtectionMode = protectmodeEnum.protectmodeELicense Or ChempakProtectionMode = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then
-                    If elMod.CheckELicense(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumChempakData, elKeyMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
+                    If elMod.CheckELicense(CheckType, aftHASPProdNumEnum.aftHASPProdNumChempakData, elKeyMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
                 End If
             End If
         End If
@@ -571,7 +571,7 @@ StartOver:
         Dim IgnoredNum As Integer
         Dim ErrorState As Integer
         Dim KeyError As Integer
-        Dim KeyType As renveviaHASPKeyType
+        Dim KeyType As aftHASPKeyType
         Dim eLMessage As String
         Dim LicenseMessage As String
         Dim USBKeyMessage As String
@@ -581,7 +581,7 @@ StartOver:
         Dim Msg1 As String                  '8/31/2017
         Dim Ans As Integer                  '10/12/2017
         Dim FreeNum As Integer              '10/9/2014
-        Dim ProductNum As renveviaHASPProdNumEnum        '11/3/2014
+        Dim ProductNum As aftHASPProdNumEnum        '11/3/2014
         Dim UnloadCancelled As Boolean
 
         If EXE_Mode Then On Error Resume Next
@@ -657,7 +657,7 @@ StartOver:
                 ' current ProtectionMode.
                 If CheckTokenOnlyAtStart And CheckType = 1 Then
                     'Do nothing becuase we don't want to get a new license at this point
-                ElseIf elMod.CheckELicense(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumArrow, eLMessage, ErrorMessage) Then
+                ElseIf elMod.CheckELicense(CheckType, aftHASPProdNumEnum.aftHASPProdNumArrow, eLMessage, ErrorMessage) Then
                     ProtectionMode = protectmodeEnum.protectmodeELicense
                     CheckTokenOnlyAtStart = True
                 Else
@@ -700,7 +700,7 @@ StartOver:
                             PrintLine(FreeNum, "  File OK: Interop.AKSHASP.dll " & IO.File.GetCreationTime(BuildFilePath("Interop.AKSHASP.dll", 1)))
                             FileClose(FreeNum)
                         End If
-                        ProductNum = renveviaHASPProdNumEnum.renveviaHASPProdNumArrow
+                        ProductNum = aftHASPProdNumEnum.aftHASPProdNumArrow
                         Call LogIntoUSBKey(CheckType, ProductNum, USBKeyMessage, RetStatus, KeyError, KeyType, ErrorState, IgnoredNum, GetUSBKeyInfo)
                     End If
                     ' Any status other than TokenFound leaves the application unprotected, even
@@ -719,7 +719,7 @@ StartOver:
                 ' unless seminar is the configured check type.
                 If CLong(SemRD, False) - CLong(AppRD, False) < 10000 Then   '1/2/2018 Verify we are using the seminar version ID by check for reasonable difference between the version dates
                     'Verify not in seminar mode by checking for application folder name containing the word "SEMINAR" and not 'QA "NEW"
-                    If (ToUpperRENVEVIA(My.Application.Info.DirectoryPath).IndexOf("RENVEVIA SEMINAR") >= 0) Or (ProtectionCheckType = protectmodeEnum.protectmodeSeminar) Then
+                    If (ToUpperAFT(My.Application.Info.DirectoryPath).IndexOf("RENVEVIA SEMINAR") >= 0) Or (ProtectionCheckType = protectmodeEnum.protectmodeSeminar) Then
                         ProtectionMode = protectmodeEnum.protectmodeSeminar
                     End If
                 End If
@@ -764,7 +764,7 @@ StartOver:
                 ' The explanation follows the protection recorded in the INI file for the last
                 ' run, not this run's result.
                 DefaultProtectMode = Get_INI_LastProtection(logfileTypeEnum.logfileApp)
-                LicenseMessage = "There was an error obtaining a license for " & RENVEVIAAppNameVer & " (" & GetAppVersionString(9) & ")." & vbCrLf & vbCrLf
+                LicenseMessage = "There was an error obtaining a license for " & AFTAppNameVer & " (" & GetAppVersionString(9) & ")." & vbCrLf & vbCrLf
                 If RetStatus = cccheckEnum.cccheckExceededUsers Then
                     LicenseMessage = LicenseMessage & "A key could be found but all licenses may be in use." & vbCrLf & vbCrLf
                 ElseIf RetStatus = cccheckEnum.cccheckWrongVersion Then
@@ -774,15 +774,15 @@ StartOver:
                 Select Case DefaultProtectMode
                     Case protectmodeEnum.protectmodeUSBKey
                         State = 0
-                        Dim LocalKeyType As renveviaHASPKeyType = Get_INI_LastKeyType()
+                        Dim LocalKeyType As aftHASPKeyType = Get_INI_LastKeyType()
                         ' -1 means no key type was stored, 0 a stand-alone key, and any other
                         ' value a network key.
                         If LocalKeyType = -1 Then  'Older software
-                            LicenseMessage = LicenseMessage & "A USB key was used the last time " & RENVEVIAAppName & " was accessed"
+                            LicenseMessage = LicenseMessage & "A USB key was used the last time " & AFTAppName & " was accessed"
                         ElseIf LocalKeyType = 0 Then
-                            LicenseMessage = LicenseMessage & "A Stand-alone USB key was used the last time " & RENVEVIAAppName & " was accessed"
+                            LicenseMessage = LicenseMessage & "A Stand-alone USB key was used the last time " & AFTAppName & " was accessed"
                         Else
-                            LicenseMessage = LicenseMessage & "A Network USB key was used the last time " & RENVEVIAAppName & " was accessed"
+                            LicenseMessage = LicenseMessage & "A Network USB key was used the last time " & AFTAppName & " was accessed"
                         End If
                         If KeyError = 1 Or KeyError = 2 Then
                             LicenseMessage = LicenseMessage & " but a USB key could not be found this time."
@@ -796,7 +796,7 @@ StartOver:
                     Case protectmodeEnum.protectmodeELicense
                         State = 1
                         LicenseMessage = LicenseMessage & "A cloud elicense was used the last time " &
-                                    RENVEVIAAppName & " was accessed.  "
+                                    AFTAppName & " was accessed.  "
                         LicenseMessage = LicenseMessage & "eLicense Status: " & vbCrLf & ErrorMessage & vbCrLf
                     Case Else
                         ' State picks the preselected option: 0 for USB diagnostics, 1 for
@@ -856,7 +856,7 @@ StartOver:
                         If RetVal <> System.Windows.Forms.DialogResult.OK Then
                             ' Closing or cancelling the dialog counts as choosing quit.
                             State = NumOptions
-                            Call ShowMessage(RENVEVIAAppName & " will now shut down.", , MsgBoxStyle.Critical)
+                            Call ShowMessage(AFTAppName & " will now shut down.", , MsgBoxStyle.Critical)
                         Else
                             State = .OptChosen
                         End If
@@ -870,7 +870,7 @@ StartOver:
                         End If
                         ' Lets the label repaint before the diagnostics block the UI.
                         System.Windows.Forms.Application.DoEvents()
-                        ProductNum = renveviaHASPProdNumEnum.renveviaHASPProdNumArrow
+                        ProductNum = aftHASPProdNumEnum.aftHASPProdNumArrow
                         Call ShowUSBKeyDiag(ProductNum, KeyType)            '11/3/2014
                     ElseIf State = 1 Then
                         If Not elValidRegistrationFile Then
@@ -925,7 +925,7 @@ StartOver:
         ' marks it NotAvailable. ReturnMessage is always left empty.
         Dim RetStatus As cccheckEnum
         Dim KeyError As Integer
-        Dim KeyType As renveviaHASPKeyType
+        Dim KeyType As aftHASPKeyType
         Dim USBKeyMessage As String
         Dim eLMessage As String
         Dim elStatus As String
@@ -940,12 +940,12 @@ StartOver:
 
         'Check to see if there is an eLicense           '10/13/2017
         If (ProtectionModeXTS = protectmodeEnum.protectmodeELicense Or ProtectionModeXTS = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then
-            If elMod.CheckELicense(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumAroXTS, eLMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
+            If elMod.CheckELicense(CheckType, aftHASPProdNumEnum.aftHASPProdNumAroXTS, eLMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
         End If
 
         'Check to see if there is a USB key
         If (ProtectionModeXTS = protectmodeEnum.protectmodeUSBKey Or ProtectionModeXTS = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then  'Check current setting first
-            Call LogIntoUSBKey(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumAroXTS, USBKeyMessage, RetStatus, KeyError, KeyType, State, Count, GetUSBKeyInfo)
+            Call LogIntoUSBKey(CheckType, aftHASPProdNumEnum.aftHASPProdNumAroXTS, USBKeyMessage, RetStatus, KeyError, KeyType, State, Count, GetUSBKeyInfo)
             If RetStatus = cccheckEnum.cccheckTokenFound Then ProtectMode = protectmodeEnum.protectmodeUSBKey
             If DebugTokens = True Then
                 FreeNum = FreeFile()
@@ -1024,7 +1024,7 @@ StartOver:
         ' and log.
         Dim RetStatus As cccheckEnum
         Dim KeyError As Integer
-        Dim KeyType As renveviaHASPKeyType
+        Dim KeyType As aftHASPKeyType
         Dim USBKeyMessage As String
         Dim eLMessage As String
         Dim elStatus As String
@@ -1039,11 +1039,11 @@ StartOver:
 
         'Check to see if there is an eLicense           '10/13/2017
         If (ProtectionModeGSC = protectmodeEnum.protectmodeELicense Or ProtectionModeGSC = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then
-            If elMod.CheckELicense(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumAroGSC, eLMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
+            If elMod.CheckELicense(CheckType, aftHASPProdNumEnum.aftHASPProdNumAroGSC, eLMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
         End If
 
         If (ProtectionModeGSC = protectmodeEnum.protectmodeUSBKey Or ProtectionModeGSC = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then  'Check current setting first
-            Call LogIntoUSBKey(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumAroGSC, USBKeyMessage, RetStatus, KeyError, KeyType, State, Count, GetUSBKeyInfo)
+            Call LogIntoUSBKey(CheckType, aftHASPProdNumEnum.aftHASPProdNumAroGSC, USBKeyMessage, RetStatus, KeyError, KeyType, State, Count, GetUSBKeyInfo)
             If RetStatus = cccheckEnum.cccheckTokenFound Then ProtectMode = protectmodeEnum.protectmodeUSBKey
             If DebugTokens = True Then
                 FreeNum = FreeFile()
@@ -1113,7 +1113,7 @@ StartOver:
         ' and log.
         Dim RetStatus As cccheckEnum
         Dim KeyError As Integer
-        Dim KeyType As renveviaHASPKeyType
+        Dim KeyType As aftHASPKeyType
         Dim USBKeyMessage As String
         Dim eLMessage As String
         Dim elStatus As String
@@ -1128,11 +1128,11 @@ StartOver:
 
         'Check to see if there is an eLicense          '10/13/2017
         If (ProtectionModeAPS = protectmodeEnum.protectmodeELicense Or ProtectionModeAPS = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then
-            If elMod.CheckELicense(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumAroAPS, eLMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
+            If elMod.CheckELicense(CheckType, aftHASPProdNumEnum.aftHASPProdNumAroAPS, eLMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
         End If
 
         If (ProtectionModeAPS = protectmodeEnum.protectmodeUSBKey Or ProtectionModeAPS = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then  'Check current setting first
-            Call LogIntoUSBKey(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumAroAPS, USBKeyMessage, RetStatus, KeyError, KeyType, State, Count, GetUSBKeyInfo)
+            Call LogIntoUSBKey(CheckType, aftHASPProdNumEnum.aftHASPProdNumAroAPS, USBKeyMessage, RetStatus, KeyError, KeyType, State, Count, GetUSBKeyInfo)
             If RetStatus = cccheckEnum.cccheckTokenFound Then ProtectMode = protectmodeEnum.protectmodeUSBKey
             If DebugTokens = True Then
                 FreeNum = FreeFile()
@@ -1202,7 +1202,7 @@ StartOver:
         ' and log.
         Dim RetStatus As cccheckEnum
         Dim KeyError As Integer
-        Dim KeyType As renveviaHASPKeyType
+        Dim KeyType As aftHASPKeyType
         Dim USBKeyMessage As String
         Dim eLMessage As String
         Dim elStatus As String
@@ -1217,11 +1217,11 @@ StartOver:
 
         'Check to see if there is an eLicense          '10/13/2017
         If (ProtectionModeANS = protectmodeEnum.protectmodeELicense Or ProtectionModeANS = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then
-            If elMod.CheckELicense(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumAroANS, eLMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
+            If elMod.CheckELicense(CheckType, aftHASPProdNumEnum.aftHASPProdNumAroANS, eLMessage, elStatus) Then ProtectMode = protectmodeEnum.protectmodeELicense Else ProtectMode = protectmodeEnum.protectmodeNoProtection
         End If
 
         If (ProtectionModeANS = protectmodeEnum.protectmodeUSBKey Or ProtectionModeANS = protectmodeEnum.protectmodeNoProtection) And ProtectMode = protectmodeEnum.protectmodeNoProtection Then  'Check current setting first
-            Call LogIntoUSBKey(CheckType, renveviaHASPProdNumEnum.renveviaHASPProdNumAroANS, USBKeyMessage, RetStatus, KeyError, KeyType, State, Count, GetUSBKeyInfo)
+            Call LogIntoUSBKey(CheckType, aftHASPProdNumEnum.aftHASPProdNumAroANS, USBKeyMessage, RetStatus, KeyError, KeyType, State, Count, GetUSBKeyInfo)
             If RetStatus = cccheckEnum.cccheckTokenFound Then ProtectMode = protectmodeEnum.protectmodeUSBKey
             If DebugTokens = True Then
                 FreeNum = FreeFile()
@@ -1375,7 +1375,7 @@ StartOver:
         End With
         InfoClass.ShowDialog()
         ' Every call ends with the shut-down notice, and the callers here go on to Quit.
-        Call ShowMessage(RENVEVIAAppName & " will now shut down.", , MsgBoxStyle.Critical)
+        Call ShowMessage(AFTAppName & " will now shut down.", , MsgBoxStyle.Critical)
 
     End Sub
 
@@ -1475,9 +1475,9 @@ StartOver:
         If IsChempakToken Then
             LocalMessage = "Found token, but it is not valid for Chempak."
         ElseIf Not String.IsNullOrEmpty(ModuleName) Then
-            LocalMessage = "Found token, but it is not valid for " & RENVEVIAAppName & " " & ModuleName & "."
+            LocalMessage = "Found token, but it is not valid for " & AFTAppName & " " & ModuleName & "."
         Else
-            LocalMessage = "Found token, but it is not valid for " & RENVEVIAAppName & "."
+            LocalMessage = "Found token, but it is not valid for " & AFTAppName & "."
         End If
         Return LocalMessage
     End Function

@@ -55,7 +55,7 @@ Partial Module SOLVMOD2
                     Case 1
                         Pressure = InternalPipeResults(PipeIndex, SectIndex).p
                         Pressure = PressureLimit(Pressure)
-                        VaporSatTemp = GetSaturationTemperatureRENVEVIAFluid(Pressure)
+                        VaporSatTemp = GetSaturationTemperatureAFTFluid(Pressure)
                         If SectIndex = 0 Then
                             PipeObj(PipeIndex).TSatInList.Add(1, VaporSatTemp)
                         ElseIf SectIndex = PipeObj(PipeIndex).NumCompSections Then
@@ -89,7 +89,7 @@ Partial Module SOLVMOD2
                                 PartPress = Pressure * MoleFractionHolder(ComponentIndex)
                                 If NumberOfPureFluids > 1 Then
                                     If ComponentData.SystemData.DatabaseSource = 2 Or ComponentData.SystemData.DatabaseSource = 3 Then
-                                        Chempak.RENVEVIASetConcentrations(NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, True)
+                                        Chempak.AFTSetConcentrations(NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, True)
                                     ElseIf ComponentData.SystemData.DatabaseSource = 6 Then
                                         UpdateSTPConditions(CShort(PipeIndex), ComponentData.objtypesEnum.objtypePipe)
                                     End If
@@ -98,7 +98,7 @@ Partial Module SOLVMOD2
                                     Call RefProp.ConfigCompositionArray_SingleFLuid(PureFluidIR(ComponentIndex), PureFluidArray)
                                     TSatPartialPure = RefProp.GetProperty_FromPT(RefProp.DynamicPropertyEnum.SaturationTemperature, PartPress, 0.0, PureFluidArray, 1, False, False, "")
                                 Else
-                                    TSatPartialPure = Chempak.RENVEVIAGetChempakPropertyPT(1, PartPress, 0.0, -1, VSatFlag, 0, True, 1)
+                                    TSatPartialPure = Chempak.AFTGetChempakPropertyPT(1, PartPress, 0.0, -1, VSatFlag, 0, True, 1)
                                 End If
                                 If SectIndex = 0 Then
                                     PipeObj(PipeIndex).TSatInList.Add(ComponentIndex, TSatPartialPure)
@@ -113,7 +113,7 @@ Partial Module SOLVMOD2
                         If SectIndex = PipeObj(PipeIndex).NumCompSections Then  ' Restore Concentration in the component solved last
                             PipeObj(PipeIndex).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
                             If NumberOfPureFluids > 1 Then
-                                Chempak.RENVEVIASetConcentrations(NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, True)
+                                Chempak.AFTSetConcentrations(NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, True)
                             End If
                         End If
                     Case Else

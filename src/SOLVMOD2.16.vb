@@ -2,12 +2,7 @@ Imports System.Math
 
 Partial Module SOLVMOD2
 
-    Private cp_Prop() As FluidData
-    Private h_Prop() As TabularData
-    Private rho_Prop() As TabularData
-
 #Region "Components"
-    Private Const SONIC_MACH_NUMBER As Double = 0.99
 #End Region
 
 #Region "Huge Sub"

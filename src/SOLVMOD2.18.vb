@@ -47,7 +47,7 @@ Partial Module SOLVMOD2
                                 ' The pipe's concentrations or standard conditions are refreshed
                                 ' before the unit conversion below, so the conversion runs after
                                 ' this pipe's mixture state is set.
-                                Chempak.RENVEVIASetConcentrations(SolveMod.NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
+                                Chempak.AFTSetConcentrations(SolveMod.NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
                             ElseIf SystemData.DatabaseSource = CodeBase.DataBaseType.REFPROP And SolutionData.ConcentrationBalance Then
                                 UpdateSTPConditions(CType(PipeIndex, Int16), ComponentData.objtypesEnum.objtypePipe)
                             End If
@@ -87,7 +87,7 @@ Partial Module SOLVMOD2
                             If (SystemData.DatabaseSource = CodeBase.DataBaseType.Chempak _
                                    Or SystemData.DatabaseSource = CodeBase.DataBaseType.CoolProp) _
                                    And SolutionData.ConcentrationBalance Then
-                                Chempak.RENVEVIASetConcentrations(SolveMod.NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
+                                Chempak.AFTSetConcentrations(SolveMod.NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
                             ElseIf SystemData.DatabaseSource = CodeBase.DataBaseType.REFPROP And SolutionData.ConcentrationBalance Then
                                 UpdateSTPConditions(CType(PipeIndex, Int16), ComponentData.objtypesEnum.objtypePipe)
                             End If
@@ -114,7 +114,7 @@ Partial Module SOLVMOD2
                             If (SystemData.DatabaseSource = CodeBase.DataBaseType.Chempak _
                                    Or SystemData.DatabaseSource = CodeBase.DataBaseType.CoolProp) _
                                    And SolutionData.ConcentrationBalance Then
-                                Chempak.RENVEVIASetConcentrations(SolveMod.NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
+                                Chempak.AFTSetConcentrations(SolveMod.NumberOfPureFluids, PipeIndex, ComponentData.objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
                             ElseIf SystemData.DatabaseSource = CodeBase.DataBaseType.REFPROP And SolutionData.ConcentrationBalance Then
                                 UpdateSTPConditions(CType(PipeIndex, Int16), ComponentData.objtypesEnum.objtypePipe)
                             End If

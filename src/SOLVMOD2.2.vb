@@ -59,7 +59,7 @@ Partial Module SOLVMOD2
                 Dim flError As Integer = 0
                 Dim Message As Integer = 0
                 Dim OutputUnitsFlag As Integer = 1
-                Z_Fluid = RENVEVIAGetChempakPropertyPT(iProp, p1Renvevia, t1Renvevia, iPhase, flError, Message, True, OutputUnitsFlag)
+                Z_Fluid = AFTGetChempakPropertyPT(iProp, p1Renvevia, t1Renvevia, iPhase, flError, Message, True, OutputUnitsFlag)
                 ' A property error also falls back to ideal gas.
                 If flError > 0 Then Z_Fluid = 1.0#
                 If Z_Fluid <= 0.0# Then Z_Fluid = 1.0#
@@ -576,9 +576,9 @@ Completed:
                 End Select
             Case GlobalDeclarations.DatabaseSourceEnum.DatabaseSourceChempak
                 If Index > 0 Then
-                    RENVEVIASetConcentrations(NumberOfPureFluids, FluidNum, ComponentData.objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
+                    AFTSetConcentrations(NumberOfPureFluids, FluidNum, ComponentData.objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
                 Else
-                    RENVEVIASetConcentrations(NumberOfPureFluids, JctNum, ComponentData.objtypesEnum.objtypeJct, SolutionData.ConcentrationBalance)
+                    AFTSetConcentrations(NumberOfPureFluids, JctNum, ComponentData.objtypesEnum.objtypeJct, SolutionData.ConcentrationBalance)
                 End If
                 T_FROM_H_Arrow = ChempakPropertyFromP_Any(1, 3, p, H)
             Case GlobalDeclarations.DatabaseSourceEnum.RefProp
@@ -628,7 +628,7 @@ Completed:
                 If UnitsExist(.FlowUnits) Then
                     If Units_Mod.IsStdNormFlow(.FlowUnits) Then
                         Pipe = JctObj(jct).PipeIndex(1)
-                        RENVEVIASetConcentrations(NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, True)
+                        AFTSetConcentrations(NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, True)
                         UpdateSTPConditions(Pipe, ComponentData.objtypesEnum.objtypePipe)
                         PipeObj(Pipe).OutputSTPDensity = Units_Mod.STP_DENSITY
                         PipeObj(Pipe).OutputNormalDensity = Units_Mod.NORMAL_DENSITY
@@ -652,14 +652,14 @@ Completed:
                 If .PumpType = PumpParams.pump_FlowBoost And UnitsExist(.DesignFlowHeadUnits) Then
                     If Units_Mod.IsStdNormFlow(.DesignFlowHeadUnits) Then
                         Pipe = JctObj(jct).PipeIndex(1)
-                        RENVEVIASetConcentrations(NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, True)
+                        AFTSetConcentrations(NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, True)
                         UpdateSTPConditions(Pipe, ComponentData.objtypesEnum.objtypePipe)
                         JctObj(jct).FlowJct = .DesignFlowHead * Units_Mod.Convert_To_lbm_s(.DesignFlowHeadUnits, -1, jct)
                     End If
                 ElseIf .ControlType = PumpParams.pump_AdditionalFlowBoostControl Then
                     If Units_Mod.IsStdNormFlow(.ControlUnits) Then
                         Pipe = JctObj(jct).PipeIndex(1)
-                        RENVEVIASetConcentrations(NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, True)
+                        AFTSetConcentrations(NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, True)
                         UpdateSTPConditions(Pipe, ComponentData.objtypesEnum.objtypePipe)
                         JctObj(jct).FlowJct = .ControlValue * Units_Mod.Convert_To_lbm_s(.ControlUnits, -1, jct)
                         ' This is called after the STP conditions for this pipe are updated.
@@ -680,7 +680,7 @@ Completed:
                         ' Other database sources get no property preparation here before the
                         ' conversion.
                         If SystemData.DatabaseSource = DatabaseSourceEnum.DatabaseSourceChempak Or SystemData.DatabaseSource = DatabaseSourceEnum.DatabaseSourceFlo Then
-                            RENVEVIASetConcentrations(NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, True)
+                            AFTSetConcentrations(NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, True)
                         ElseIf SystemData.DatabaseSource = DatabaseSourceEnum.RefProp Then
                             UpdateSTPConditions(Pipe, ComponentData.objtypesEnum.objtypePipe)
                         End If
@@ -696,7 +696,7 @@ Completed:
                 If .BoundaryFlowType = Branch.BranchParams.Branch_Known_Direction_Flow And UnitsExist(.BoundaryFlowUnits) And .BoundaryFlow > 0 Then
                     If Units_Mod.IsStdNormFlow(.BoundaryFlowUnits) Then
                         If SystemData.DatabaseSource = DatabaseSourceEnum.DatabaseSourceChempak Or SystemData.DatabaseSource = DatabaseSourceEnum.DatabaseSourceFlo Then
-                            RENVEVIASetConcentrations(NumberOfPureFluids, jct, ComponentData.objtypesEnum.objtypeJct, True)
+                            AFTSetConcentrations(NumberOfPureFluids, jct, ComponentData.objtypesEnum.objtypeJct, True)
                         ElseIf SystemData.DatabaseSource = DatabaseSourceEnum.RefProp Then
                             UpdateSTPConditions(jct, ComponentData.objtypesEnum.objtypeJct)
                         End If

@@ -661,9 +661,9 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
 
 
                 ' Set the concentrations
-                Chempak.RENVEVIASetConcentrations(SolveMod.NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, ComponentData.SolutionData.ConcentrationBalance)
+                Chempak.AFTSetConcentrations(SolveMod.NumberOfPureFluids, Pipe, ComponentData.objtypesEnum.objtypePipe, ComponentData.SolutionData.ConcentrationBalance)
 
-                CP_Arrow = CSng(Chempak.RENVEVIAGetChempakPropertyPT(5, p, T, 0, ChempakError, 0, True, 1))
+                CP_Arrow = CSng(Chempak.AFTGetChempakPropertyPT(5, p, T, 0, ChempakError, 0, True, 1))
 
 
             Case ComponentData.FluidDatabaseSource.ASME_STEAM

@@ -227,7 +227,7 @@ Partial Module SOLVMOD2
                             If StaticPress >= VaporPressure Then
                                 args = New List(Of String)
 
-                                MessageType = messageTypeEnum.RENVEVIAStandardPipePressAboveSaturation
+                                MessageType = messageTypeEnum.AFTStandardPipePressAboveSaturation
                                 Select Case i
                                     Case 1
                                         NumString = PipeObj(PipeIndex).Number

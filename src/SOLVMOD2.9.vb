@@ -288,12 +288,12 @@ Partial Module SOLVMOD2
     ''' text while the caption is localized. Each call that finds entries adds another tab page.
     ''' </summary>
     Friend Sub DispSonicChokeInfo()
-        Dim NewTab As AFTTabPage
+        Dim NewTab As RENVEVIATabPage
         ' The list is cleared first so that repeated calls do not duplicate the messages.
         FORMOutput.LST_SonicChoking.Items.Clear()
         GlobalDeclarations.MessageManager.displaySonicChoking(FORMOutput.LST_SonicChoking)
         If FORMOutput.LST_SonicChoking.Items.Count > 0 Then
-            NewTab = New AFTTabPage
+            NewTab = New RENVEVIATabPage
             With NewTab
                 .Name = "Sonic Choking"
                 .Text = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Sonic Choking", "", "", "", "", "", "")

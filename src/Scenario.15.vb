@@ -79,7 +79,7 @@ Partial Friend Class Scenario
                 TempMesg = "Auto-saving model file. Please wait."
             End If
             FormGlobalMesssage = New Cancel_Form
-            FormGlobalMesssage.ShowGenericMessage(RENVEVIAAppName, TempMesg, False)
+            FormGlobalMesssage.ShowGenericMessage(AFTAppName, TempMesg, False)
             FormGlobalMesssage.Show()
             FormGlobalMesssage.BringToFront() 'make sure window comes to the front
             Application.DoEvents()

@@ -7,43 +7,6 @@ Imports DevExpress.XtraBars.Docking2010.Views
 Imports System.Xml.Serialization
 Partial Friend Class Scenario
 
-    Friend Name As String
-    Friend Parent As String
-    Friend FullPath As String
-    Private mvarScenarioJctDataList As List(Of String)
-    Private mvarScenarioPipeDataList As List(Of String)
-    Private ScenarioSysProps As ComponentData.SystemProperties
-    Private mvarScenarioSolutionCtrl As ComponentData.SolutionInfo
-    Private ScenarioOutputData As ComponentData.OutputStyle
-    Private ScenarioTransientControlData As ComponentData.TransientControlStyle
-    Private ScenarioCostSettings As Optimization_Mod.CostInfoType
-    Private ScenarioOptCtrl As Optimization_Mod.OptimizationInfo
-    Private ScenarioGSCCtrl As Optimization_Mod.OptimizationInfo
-    Private ScenarioGSCVariables As DynamicArray
-    Private ScenarioGSCGoals As DynamicArray
-    Private mvarScenarioExcelExportApply As List(Of Integer)
-    Private NumScenarioJctDeltas As Integer
-    Private ScenarioJctDeltas() As ComponentData.JctDeltaType
-    Private ScenarioVRData As Graphics.VisualPrefInfo
-    Private mvarNumParentDBConnects As Integer
-    Private mvarParentDBObjs() As DatabaseObject
-    Private mvarNumScenarioDBConnects As Integer
-    Private ScenarioDBObjs() As DatabaseObject
-    Private ScenarioLastWorkspaceXValue As Single
-    Private ScenarioLastWorkspaceYValue As Single
-    Private ScenarioLastZoom As Single
-    Private ScenarioBackgroundPicturePath As String
-    Private ScenarioBackgroundPictureHeight As Single
-    Private ScenarioBackgroundPictureWidth As Single
-    Private ScenarioBackgroundPictureKeepRatio As Boolean
-    Private ScenarioChecklist() As Integer
-    Private mvarScenarioOutputFileName As String
-    Private ScenarioAnalysisType As Integer
-    Private ScenarioGscAccess As Integer
-    Private ScenarioSSLModel As Integer
-    Private ScenarioSizingAccess As Integer
-    Private ScenarioCostCalcMode As Integer
-
 #Region "Loading Scenario"
 
     ''' <summary>
@@ -425,10 +388,10 @@ Partial Friend Class Scenario
                     FORMWorkspace.DiagramWS.Document.Add(NewPipe.GoPipe)
                     NewPipe.Selected = False   'reduce unnecessary drawing
                     FORMWorkspace.DiagramWS.Document.LinksLayer.MoveBefore(Nothing, NewPipe.GoPipe)
-                    NewPipe.GoPipe.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+                    NewPipe.GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
                     ' The link keeps a back-reference to its pipe, and this is set before
                     ' SetPipeProperties is called on it.
-                    NewPipe.GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+                    NewPipe.GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
                     NewPipe.GoPipe.SetPipeProperties(FORMWorkspace.DiagramWS)
                     NewPipe = Nothing
                 End If
@@ -457,8 +420,8 @@ Partial Friend Class Scenario
                     FORMWorkspace.DiagramWS.Document.Add(NewPipe.GoPipe)
                     NewPipe.Selected = False   'reduce unnecessary drawing
                     FORMWorkspace.DiagramWS.Document.LinksLayer.MoveBefore(Nothing, NewPipe.GoPipe)
-                    NewPipe.GoPipe.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
-                    NewPipe.GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+                    NewPipe.GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+                    NewPipe.GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
                     NewPipe.GoPipe.SetPipeProperties(FORMWorkspace.DiagramWS)
                     NewPipe = Nothing
                 End If

@@ -60,7 +60,7 @@ Partial Friend Class Scenario
             Dim ThisLeftStr As String
             ThisLeftStr = ""
             For Each tstr In mvarSysPropData.Keys
-                If ToUpperRENVEVIA(tstr) = "FLUID DATABASE SOURCE" Then
+                If ToUpperAFT(tstr) = "FLUID DATABASE SOURCE" Then
                     ThisLeftStr = tstr
                     Exit For
                 End If
@@ -78,7 +78,7 @@ Partial Friend Class Scenario
 
             ThisLeftStr = ""
             For Each tstr In mvarSysPropData.Keys
-                If ToUpperRENVEVIA(tstr) = "FRACTION UNITS" Then
+                If ToUpperAFT(tstr) = "FRACTION UNITS" Then
                     ThisLeftStr = tstr
                     Exit For
                 End If
@@ -96,7 +96,7 @@ Partial Friend Class Scenario
             For Each tstr In mvarSysPropData.Keys
                 ' Takes the first key, in enumeration order, whose upper-cased name starts with
                 ' FLUID.
-                If ToUpperRENVEVIA(tstr).StartsWith("FLUID") Then
+                If ToUpperAFT(tstr).StartsWith("FLUID") Then
                     ThisLeftStr = tstr
                     Exit For
                 End If
@@ -180,7 +180,7 @@ Partial Friend Class Scenario
             Dim ThisLeftStr As String
             ThisLeftStr = ""
             For Each tstr In mvarSysPropData.Keys
-                If ToUpperRENVEVIA(tstr).StartsWith("FLUID") Then ' there was no underscore until version 5.
+                If ToUpperAFT(tstr).StartsWith("FLUID") Then ' there was no underscore until version 5.
                     ThisLeftStr = tstr
                     Exit For
                 End If
@@ -199,7 +199,7 @@ Partial Friend Class Scenario
             Dim ThisLeftStr As String
             ThisLeftStr = ""
             For Each tstr In mvarSysPropData.Keys
-                If ToUpperRENVEVIA(tstr) = "ATMOSPHERIC PRESSURE" Then
+                If ToUpperAFT(tstr) = "ATMOSPHERIC PRESSURE" Then
                     ThisLeftStr = tstr
                     Exit For
                 End If
@@ -268,7 +268,7 @@ Partial Friend Class Scenario
             ' Connection lines are keyed "0" to NumDBConnectionLines - 1 as strings.
             For i = 0 To NumDBConnectionLines - 1
                 'Pass Over the Number of Databases Connections...shouldn't be here
-                If ToUpperRENVEVIA(mvarDBConnection.Item(CStr(i))) <> "NUMBER OF DATABASES" Then
+                If ToUpperAFT(mvarDBConnection.Item(CStr(i))) <> "NUMBER OF DATABASES" Then
                     DB = New DatabaseObject
                     DB.ParseDBInfo(mvarDBConnection.Item(CStr(i)), "", False)
 
@@ -428,7 +428,7 @@ Partial Friend Class Scenario
             ThisLeftStr = ""
             For Each tstr In mvarOutputData.Keys
                 ' There is no Exit For, so the last matching key is used, not the first.
-                If ToUpperRENVEVIA(tstr) = "COST REPORT ORDER" Then
+                If ToUpperAFT(tstr) = "COST REPORT ORDER" Then
                     ThisLeftStr = tstr
                 End If
             Next
@@ -477,7 +477,7 @@ Partial Friend Class Scenario
         If (OrigFileAppNum = appNumbers.appNumberFathom Or OrigFileAppNum = appNumbers.appNumberMercury) And OrigFileVer <= 7 Then
             ThisLeftStr = ""
             For Each tstr In mvarOutputData.Keys
-                If ToUpperRENVEVIA(tstr).Contains(ToUpperRENVEVIA("Reservoir Summary Order")) Then
+                If ToUpperAFT(tstr).Contains(ToUpperAFT("Reservoir Summary Order")) Then
                     ThisLeftStr = tstr
                 End If
             Next
@@ -497,7 +497,7 @@ Partial Friend Class Scenario
             If OrigFileVer = 2 Then
                 ThisLeftStr = ""
                 For Each tstr In mvarOutputData.Keys
-                    If ToUpperRENVEVIA(tstr).Contains(ToUpperRENVEVIA("Data Units")) Then
+                    If ToUpperAFT(tstr).Contains(ToUpperAFT("Data Units")) Then
                         ThisLeftStr = tstr
                     End If
                 Next
@@ -513,7 +513,7 @@ Partial Friend Class Scenario
                 'May still exist in the current version of the file
                 ThisLeftStr = ""
                 For Each tstr In mvarOutputData.Keys
-                    If ToUpperRENVEVIA(tstr).Contains(ToUpperRENVEVIA("Valve Summary Order")) Then
+                    If ToUpperAFT(tstr).Contains(ToUpperAFT("Valve Summary Order")) Then
                         ThisLeftStr = tstr
                     End If
                 Next
@@ -534,7 +534,7 @@ Partial Friend Class Scenario
                 'May still exist in the current version of the file
                 ThisLeftStr = ""
                 For Each tstr In mvarOutputData.Keys
-                    If ToUpperRENVEVIA(tstr).Contains(ToUpperRENVEVIA("Compressor Summary Order")) Then
+                    If ToUpperAFT(tstr).Contains(ToUpperAFT("Compressor Summary Order")) Then
                         ThisLeftStr = tstr
                     End If
                 Next
@@ -557,7 +557,7 @@ Partial Friend Class Scenario
                 'May still exist in the current version of the file
                 ThisLeftStr = ""
                 For Each tstr In mvarOutputData.Keys
-                    If ToUpperRENVEVIA(tstr).Contains(ToUpperRENVEVIA("Hex Summary Order")) Then
+                    If ToUpperAFT(tstr).Contains(ToUpperAFT("Hex Summary Order")) Then
                         ThisLeftStr = tstr
                     End If
                 Next
@@ -586,7 +586,7 @@ Partial Friend Class Scenario
                 ' This must run after the version-3 value remapping above, which looks the entry
                 ' up under its old "Compressor Summary Order" key; the key is renamed here for
                 ' every Arrow/Titan file up to version 4.
-                If ToUpperRENVEVIA(tstr).Contains(ToUpperRENVEVIA("Compressor Summary Order")) Then
+                If ToUpperAFT(tstr).Contains(ToUpperAFT("Compressor Summary Order")) Then
                     ThisLeftStr = tstr
                 End If
             Next
@@ -602,7 +602,7 @@ Partial Friend Class Scenario
         If OrigFileAppNum = appNumbers.appNumberMercury Or OrigFileAppNum = appNumbers.appNumberTitan Then
             ThisLeftStr = ""
             For Each tstr In mvarOutputData.Keys
-                If ToUpperRENVEVIA(tstr).Contains(ToUpperRENVEVIA("Optimization")) Then
+                If ToUpperAFT(tstr).Contains(ToUpperAFT("Optimization")) Then
                     ThisLeftStr = tstr
                 End If
             Next

@@ -313,8 +313,8 @@ Partial Public Class ScenarioCompareSelect_UC
             ' Junction types are sorted by name before sections are added. A duplicate type name
             ' would make Add throw.
             Dim JctIDs As New SortedList(Of String, Integer)
-            For intJunctionID = 0 To CMB_JunctionTypes.AFTList.Count - 1 Step 1
-                JctIDs.Add(CMB_JunctionTypes.AFTList(intJunctionID).Name, CMB_JunctionTypes.AFTList(intJunctionID).Value)
+            For intJunctionID = 0 To CMB_JunctionTypes.RENVEVIAList.Count - 1 Step 1
+                JctIDs.Add(CMB_JunctionTypes.RENVEVIAList(intJunctionID).Name, CMB_JunctionTypes.RENVEVIAList(intJunctionID).Value)
             Next
 
             For Each JctName As KeyValuePair(Of String, Integer) In JctIDs

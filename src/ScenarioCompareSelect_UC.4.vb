@@ -38,8 +38,8 @@ Partial Public Class ScenarioCompareSelect_UC
         ' Keyed by type name so junction sections appear in alphabetical order. Two types with the
         ' same name would make Add throw.
         JctTypeName = New SortedList(Of String, Integer)
-        For i As Integer = 0 To CMB_JunctionTypes.AFTList.Count - 1
-            JctTypeName.Add(CMB_JunctionTypes.AFTList(i).Name, CMB_JunctionTypes.AFTList(i).Value)
+        For i As Integer = 0 To CMB_JunctionTypes.RENVEVIAList.Count - 1
+            JctTypeName.Add(CMB_JunctionTypes.RENVEVIAList(i).Name, CMB_JunctionTypes.RENVEVIAList(i).Value)
         Next
 
         '... Sets up major section header in junctions

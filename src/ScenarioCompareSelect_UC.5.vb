@@ -487,9 +487,9 @@ Partial Public Class ScenarioCompareSelect_UC
         With SpecialSearchForm
             .AllowOnlyObjType = 2 'pipeType
             'Fill in the SpecialSearchForm with data from this tab's LST_ShowPipes (personal checked vars are getting wiped out during this process)
-            For i = 0 To .LST_ShowPipes.AFTList.Count - 1
-                PipeTag = .LST_ShowPipes.AFTList(i).Value
-                index = .LST_ShowPipes.AFTListGetIndex(PipeTag)
+            For i = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
+                PipeTag = .LST_ShowPipes.RENVEVIAList(i).Value
+                index = .LST_ShowPipes.RENVEVIAListGetIndex(PipeTag)
                 If .LST_ShowPipes.GetItemChecked(i) Then
                     .LST_ShowPipes.SetItemChecked(index, True)
                 Else
@@ -503,9 +503,9 @@ Partial Public Class ScenarioCompareSelect_UC
 
             ' The list is read by position, but the grid is updated by tag. List positions and
             ' grid rows do not line up, so the tag is the only common key.
-            For i As Integer = 0 To .LST_ShowPipes.AFTList.Count - 1
+            For i As Integer = 0 To .LST_ShowPipes.RENVEVIAList.Count - 1
                 'NOTE:  NOW LST_SHOWPIPES IN SPECIALSEARCHFORM HAS A CONNECTION TO THE AAIMAIN TAGS (itemdata), AND THE INDICES DO NOT MATCH
-                PipeTag = .LST_ShowPipes.AFTList(i).Value
+                PipeTag = .LST_ShowPipes.RENVEVIAList(i).Value
                 If .LST_ShowPipes.GetItemChecked(i) Then  'from the .vb form, use sub... not the on in the form.
                     SelectPipeIndexInGrid(PipeTag, True)
                 Else
@@ -572,9 +572,9 @@ Partial Public Class ScenarioCompareSelect_UC
             'NOTE:  THIS FORM in GLOBAL ENV GOT CHANGED TO AN OVERLOADED FUNCTION FOR THIS FORM TO NOT DISPLAY, OR OPERATE
             .AllowOnlyObjType = 1
             'Fill in the SpecialSearchForm with data from this tab's LST_ShowJcts (personal checked vars are getting wiped out during this process)
-            For i As Integer = 0 To .LST_ShowJcts.AFTList.Count - 1
-                JctTag = .LST_ShowJcts.AFTList(i).Value    'SPECIAL CLEANUP SINCE LIST BOX ISN'T IN AFTLIST AND SPECIALSEARCHFORM IS FAR FROM COMPLETE
-                index = .LST_ShowJcts.AFTListGetIndex(JctTag)
+            For i As Integer = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
+                JctTag = .LST_ShowJcts.RENVEVIAList(i).Value    'SPECIAL CLEANUP SINCE LIST BOX ISN'T IN AFTLIST AND SPECIALSEARCHFORM IS FAR FROM COMPLETE
+                index = .LST_ShowJcts.RENVEVIAListGetIndex(JctTag)
                 If .LST_ShowJcts.GetItemChecked(i) Then
                     .LST_ShowJcts.SetItemChecked(index, True)
                 Else
@@ -588,9 +588,9 @@ Partial Public Class ScenarioCompareSelect_UC
 
             ' As with pipes, each list entry is matched to a grid row by junction tag, not by
             ' index.
-            For i As Integer = 0 To .LST_ShowJcts.AFTList.Count - 1
+            For i As Integer = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
                 'NOTE:  NOW LST_SHOWJCTS IN SPECIALSEARCHFORM HAS A CONNECTION TO THE AAIMAIN TAGS (itemdata), AND THE INDICES DO NOT MATCH
-                JctTag = .LST_ShowJcts.AFTList(i).Value
+                JctTag = .LST_ShowJcts.RENVEVIAList(i).Value
                 If .LST_ShowJcts.GetItemChecked(i) Then  'from the .vb form, use sub... not the one in the form.
                     SelectJctIndexInGrid(JctTag, True)
                 Else

@@ -89,7 +89,7 @@ Partial Class ScenarioCompareSelect_UC
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Panel7 = New System.Windows.Forms.Panel
-        Me.CMB_JunctionTypes = New CodeBase.AFTComboBox
+        Me.CMB_JunctionTypes = New CodeBase.RENVEVIAComboBox
         Me.mSelectScenarios = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cSelectParent = New System.Windows.Forms.ToolStripMenuItem
         Me.cSelectAncestors = New System.Windows.Forms.ToolStripMenuItem

@@ -187,7 +187,7 @@ Partial Friend Class ScenarioManager
                     strMsg = "Auto-saving model file. Please wait."
                 End If
                 FormGlobalMesssage = New Cancel_Form
-                FormGlobalMesssage.ShowGenericMessage(RENVEVIAAppName, strMsg, False)
+                FormGlobalMesssage.ShowGenericMessage(AFTAppName, strMsg, False)
                 FormGlobalMesssage.Show() : FormGlobalMesssage.BringToFront()
                 System.Windows.Forms.Application.DoEvents()
                 ' Polls once a second, pumping messages so the notice stays painted while waiting.
@@ -223,7 +223,7 @@ Partial Friend Class ScenarioManager
         ' the new scenario.
         ClearScenarioObjects() 'Clear scenario objects prior to loading new scenario objectss
         ClearOutputWindows()
-        FORMWorkspace.DiagramWS.RENVEVIAClear()
+        FORMWorkspace.DiagramWS.AFTClear()
 
         FORMMDI.WrkspaceObjProps1.HideData()
         FORMMDI.WrkspaceObjProps1.Text = "Properties"
@@ -252,7 +252,7 @@ Partial Friend Class ScenarioManager
         If Not String.IsNullOrEmpty(ErrMsg) Then
             Dim NewMsg As String
             Cursor.Current = Cursors.Default
-            NewMsg = "An error occurred loading scenario into " & RENVEVIAAppName & "."
+            NewMsg = "An error occurred loading scenario into " & AFTAppName & "."
             NewMsg = NewMsg & vbCrLf & ErrMsg
             ShowMessage(NewMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 

@@ -621,7 +621,7 @@ Partial Friend Class ScenarioManager
 
     End Sub
 
-    Friend Sub LoadScenariosIntoList(ByRef LocalList As AFTListBox, ByRef FillStyle As Integer)
+    Friend Sub LoadScenariosIntoList(ByRef LocalList As RENVEVIAListBox, ByRef FillStyle As Integer)
         If EXE_Mode Then On Error Resume Next
         ' BindStart and BindEnd bracket the fill. Only scenario 1 is passed in, and the list holds
         ' what it adds.
@@ -630,7 +630,7 @@ Partial Friend Class ScenarioManager
         LocalList.BindEnd()
     End Sub
 
-    Friend Sub LoadScenariosIntoList(ByRef LocalList As AFTCheckedListBox, ByRef FillStyle As Integer)
+    Friend Sub LoadScenariosIntoList(ByRef LocalList As RENVEVIACheckedListBox, ByRef FillStyle As Integer)
         If EXE_Mode Then On Error Resume Next
         LocalList.BindStart()
         mvarScenario(1).LoadScenarioIntoList(LocalList, FillStyle)

@@ -2133,12 +2133,12 @@ Friend Class Screen_Cls
     ' Inputs    : LocalList - listbox object in the calling module that needs to be set.
     '---------------------------------------------------------------------------------------
     '
-    Friend Sub SelectJctTypeMDParamsInListBox(LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(LocalList As RENVEVIACheckedListBox)
 
         With LocalList
-            For ItemIndex As Integer = 0 To .AFTList.Count - 1
+            For ItemIndex As Integer = 0 To .RENVEVIAList.Count - 1
                 ' Each list item's Value is a jctscreenlistItems ID.
-                .SetItemChecked(ItemIndex, JctTypeMDParamIsSelected(LocalList.AFTList(ItemIndex).Value))
+                .SetItemChecked(ItemIndex, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(ItemIndex).Value))
             Next
         End With 'LocalList
     End Sub

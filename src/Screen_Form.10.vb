@@ -49,7 +49,7 @@ Partial Friend Class Screen_Form
                     ' it.
                     E.DrawCell()
                     'Paste image in the cell
-                    E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, rect)
+                    E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
                     Exit Sub
                 End If
             End If

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports Junction_Mod
+Imports CodeBase.Junction_Mod
 
 Partial Friend Class Screen_Form
     Inherits System.Windows.Forms.Form

@@ -19,8 +19,6 @@ Partial Friend Class Screen_Form
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
     Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
 
-    Private Property IsLoadingUnits As Boolean
-
     ''' <summary>
     ''' Any exception while disposing the controls is swallowed, so the form always finishes
     ''' closing.

@@ -21,7 +21,7 @@ Partial Friend Class Screen_Form
                 TXT_UserBaseArea.Text = ""
             Else
                 ' Cases 0, 1, 4 and 5 take no user base area, so the entry is blanked and locked.
-                Select Case CMB_BaseAreaType.AFTListSelectedValue
+                Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
                     Case 0, 1, 4, 5
                         CMB_UserBaseAreaUnits.BindStart()
 
@@ -339,7 +339,7 @@ Partial Friend Class Screen_Form
 
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
-            If .AFTList.Count > 0 Then
+            If .RENVEVIAList.Count > 0 Then
                 ' Every selection is cleared at once, so the list only displays items and never
                 ' holds a selection.
                 .SelectedIndex = -1

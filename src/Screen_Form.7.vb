@@ -129,7 +129,7 @@ Partial Friend Class Screen_Form
                 Resp = Change_ComboBox_ListIndex(Me.CMB_MultiplierDiameterUnits, .XUnits, False, False, False)
             End With
 
-            Me.CMB_BaseAreaType.SelectedIndex = Me.CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
+            Me.CMB_BaseAreaType.SelectedIndex = Me.CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
             ' A base area type of 2 or more means a user-entered base area. Lower types are
             ' saved with a value of 0 and units None.
             If .BaseAreaType >= 2 Then
@@ -158,9 +158,9 @@ Partial Friend Class Screen_Form
                 If j >= 0 Then Me.LST_Constraints.SetItemChecked(j, True)
             Next i
             ' The select buttons are disabled when the constraint list is empty.
-            Me.BTN_SelectConstraint_All.Enabled = (Me.LST_Constraints.AFTList.Count > 0)
-            Me.BTN_SelectConstraint_None.Enabled = (Me.LST_Constraints.AFTList.Count > 0)
-            Me.BTN_SelectConstraint_Invert.Enabled = (Me.LST_Constraints.AFTList.Count > 0)
+            Me.BTN_SelectConstraint_All.Enabled = (Me.LST_Constraints.RENVEVIAList.Count > 0)
+            Me.BTN_SelectConstraint_None.Enabled = (Me.LST_Constraints.RENVEVIAList.Count > 0)
+            Me.BTN_SelectConstraint_Invert.Enabled = (Me.LST_Constraints.RENVEVIAList.Count > 0)
             ' All cost options are cleared first. An OptimizeFlag not handled below leaves
             ' every option unchecked.
             Call ClearOptions(Me.FRM_Optimize)
@@ -236,14 +236,14 @@ Partial Friend Class Screen_Form
 
             .BindStart()
 
-            .AFTListAdd("Perforated Plate (Sharp-Edged)", 0)
-            .AFTListAdd("Perforated Plate (Round-Edged)", 1)
-            .AFTListAdd("Circular Wire Screen", 2)
-            .AFTListAdd("Silk Thread Screen", 3)
+            .RENVEVIAListAdd("Perforated Plate (Sharp-Edged)", 0)
+            .RENVEVIAListAdd("Perforated Plate (Round-Edged)", 1)
+            .RENVEVIAListAdd("Circular Wire Screen", 2)
+            .RENVEVIAListAdd("Silk Thread Screen", 3)
 
             .BindEnd()
 
-            Me.CMB_StandardTypeScreens.SelectedIndex = .AFTListGetIndex(0)
+            Me.CMB_StandardTypeScreens.SelectedIndex = .RENVEVIAListGetIndex(0)
         End With
 
     End Sub
@@ -316,7 +316,7 @@ Partial Friend Class Screen_Form
         CopiedJctNumber = ScenarioMgr.FindParentArrayIndex(1, (JctObj(CurrentJctIndex).Number))
 
         If CopiedJctNumber > 0 Then
-            Me.CMB_SameAs.AFTListInsert(0, "Parent Junction Data", CopiedJctNumber)
+            Me.CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", CopiedJctNumber)
             Me.CMB_SameAs.SelectedIndex = -1
         End If
         ' Screen data is loaded only after every combo is filled, because it selects entries
@@ -442,7 +442,7 @@ Partial Friend Class Screen_Form
 
             .BaseAreaUnits = "None"
 
-            .BaseAreaType = Me.CMB_BaseAreaType.AFTListSelectedValue()
+            .BaseAreaType = Me.CMB_BaseAreaType.RENVEVIAListSelectedValue()
             ' With no selection the type is stored as 0 rather than a negative value.
             If .BaseAreaType < 0 Then .BaseAreaType = 0
 

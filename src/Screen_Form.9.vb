@@ -281,7 +281,7 @@ Partial Friend Class Screen_Form
 		Dim ScreenFlowArea As Single = Convert_To_Feet_Squared(CMB_FlowAreaUnits.Text) * CommonNumbers.[CSingle](TXT_FlowArea.Text)
 
 		Dim BaseArea As Single
-		Dim BaseAreaType = CType(CMB_BaseAreaType.AFTListSelectedValue, BaseAreaTypeEnum)
+		Dim BaseAreaType = CType(CMB_BaseAreaType.RENVEVIAListSelectedValue, BaseAreaTypeEnum)
 		Select Case BaseAreaType
 			Case BaseAreaTypeEnum.baseareaUpstream
 				BaseArea = UpstreamPipeArea

@@ -32,8 +32,8 @@ Partial Friend Class Screen_Form
 	Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
-	Friend WithEvents GRA_Curve As AFTGraph
-	Friend WithEvents TAB_DesignAlerts As AFTTabPage
+	Friend WithEvents GRA_Curve As RENVEVIAGraph
+	Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
 	Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents Panel2 As System.Windows.Forms.Panel

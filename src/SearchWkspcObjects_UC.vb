@@ -225,28 +225,28 @@ Friend Class SearchWkspcObjects_UC
             Case PrimaryWindowEnum.OUTPUT_WINDOW
                 Select Case obj
                     Case ComponentData.objtypesEnum.objtypePipe
-                        For Each tab1 As AFTTabPage In FORMOutput.TAB_PipeOutput.TabPages
+                        For Each tab1 As RENVEVIATabPage In FORMOutput.TAB_PipeOutput.TabPages
                             FindInGrid(tab1, Tag)
                         Next
                     Case ComponentData.objtypesEnum.objtypeJct
-                        For Each tab2 As AFTTabPage In FORMOutput.TAB_JunctionOutput.TabPages
+                        For Each tab2 As RENVEVIATabPage In FORMOutput.TAB_JunctionOutput.TabPages
                             FindInGrid(tab2, Tag)
                         Next
                 End Select
             Case PrimaryWindowEnum.MODEL_DATA_WINDOW
                 Select Case obj
                     Case ComponentData.objtypesEnum.objtypePipe
-                        For Each tab1 As AFTTabPage In FORMInput.TAB_MDPipes.TabPages
+                        For Each tab1 As RENVEVIATabPage In FORMInput.TAB_MDPipes.TabPages
                             FindInGrid(tab1, Tag)
                         Next
                     Case ComponentData.objtypesEnum.objtypeJct
-                        For Each tab2 As AFTTabPage In FORMInput.TAB_MDJunctions.TabPages
+                        For Each tab2 As RENVEVIATabPage In FORMInput.TAB_MDJunctions.TabPages
                             FindInGrid(tab2, Tag)
                         Next
                 End Select
         End Select
     End Sub
-    Sub FindInGrid(tab As AFTTabPage, findInt As Integer)
+    Sub FindInGrid(tab As RENVEVIATabPage, findInt As Integer)
         For Each ctrl1 As Control In tab.Controls
             If TypeOf ctrl1 Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Then
                 Dim grid2 As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = ctrl1

@@ -170,7 +170,7 @@ Partial Class SelectSpecial_Form
         Me.BTN_SetColors.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_SetColors.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_SetColors.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_SetColors.Image = My.Resources.Resources.renvevia16_Color_Mode_Spot_Color
+        Me.BTN_SetColors.Image = My.Resources.Resources.aft16_Color_Mode_Spot_Color
         Me.BTN_SetColors.Location = New System.Drawing.Point(177, 41)
         Me.BTN_SetColors.Name = "BTN_SetColors"
         Me.BTN_SetColors.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -270,7 +270,7 @@ Partial Class SelectSpecial_Form
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(325, 439)
         Me.BTN_OK.Name = "BTN_OK"
@@ -460,7 +460,7 @@ Partial Class SelectSpecial_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(421, 439)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -475,7 +475,7 @@ Partial Class SelectSpecial_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(531, 439)
         Me.BTN_Help.Name = "BTN_Help"

@@ -738,7 +738,7 @@ Friend Class SelectSpecial_Form
                         SetSelectButtonEnabled(True, True)
                         LBL_SubSelectionType.Text = "Layer Name:"
                         With CMB_SubSelectionType
-                            FillLayersRENVEVIAListControl(CMB_SubSelectionType, LayerCategoryEnum.Standard)
+                            FillLayersAFTListControl(CMB_SubSelectionType, LayerCategoryEnum.Standard)
 
                             ' The first layer is chosen only if there is one. SelectObjects treats
                             ' layer value 0 as no choice and does nothing.
@@ -1392,7 +1392,7 @@ Friend Class SelectSpecial_Form
         If EXE_Mode Then On Error Resume Next
         If Me.LoadFlag Or MaxPipeIndex = 0 Then Exit Sub
         Dim indexValue As Integer = Me.LST_ShowPipes.RENVEVIAList.Count
-        Dim selectedItems As List(Of RENVEVIAListItem)
+        Dim selectedItems As List(Of AFTListItem)
         Dim PipeList As RENVEVIACheckedListBox
         PipeList = Me.LST_ShowPipes
         selectedItems = SaveCheckedItemsInList(PipeList)
@@ -1421,7 +1421,7 @@ Friend Class SelectSpecial_Form
         If (Me.LoadFlag) Or (MaxJctIndex = 0) Then Exit Sub
         indexValue = LST_ShowJcts.RENVEVIAList.Count
         Dim JctList As RENVEVIACheckedListBox
-        Dim selectedItems As List(Of RENVEVIAListItem)
+        Dim selectedItems As List(Of AFTListItem)
         JctList = LST_ShowJcts
         selectedItems = SaveCheckedItemsInList(JctList)
         LST_ShowJcts = JctList

@@ -6,12 +6,12 @@
 Public Class SelteVel
 
   Inherits System.Windows.Forms.ComboBox
-  Implements RENVEVIAListControl
+  Implements AFTListControl
 
   Private mRENVEVIADefaultValue As Integer
   Private mRENVEVIADefaultNAme As String
 
-  Private mRENVEVIAList As New System.ComponentModel.BindingList(Of RENVEVIAListPairItem)
+  Private mRENVEVIAList As New System.ComponentModel.BindingList(Of AFTListPairItem)
   Private BindStarted As Boolean = False
   Friend Property UnitFamily As UnitFamily_Cls
 
@@ -19,14 +19,14 @@ Public Class SelteVel
     MyBase.New()
     ' do nothing here
   End Sub
-  Public Sub BindEnd() Implements RENVEVIAListControl.BindEnd
+  Public Sub BindEnd() Implements AFTListControl.BindEnd
     Me.DataSource = mRENVEVIAList
   End Sub
-  Public Sub BindStart() Implements RENVEVIAListControl.BindStart
+  Public Sub BindStart() Implements AFTListControl.BindStart
     '   caution, lots of hidden code
     Me.DataSource = Nothing
     ' Each BindStart begins an empty list, so entries added before it are lost.
-    mRENVEVIAList = New System.ComponentModel.BindingList(Of RENVEVIAListPairItem)
+    mRENVEVIAList = New System.ComponentModel.BindingList(Of AFTListPairItem)
     mRENVEVIAList.AllowNew = True
     mRENVEVIAList.AllowRemove = True
     mRENVEVIAList.RaiseListChangedEvents = True
@@ -40,7 +40,7 @@ Public Class SelteVel
   End Sub
 
   <System.ComponentModel.Browsable(False)>
-  Friend ReadOnly Property RENVEVIAList() As System.ComponentModel.BindingList(Of RENVEVIAListPairItem)
+  Friend ReadOnly Property RENVEVIAList() As System.ComponentModel.BindingList(Of AFTListPairItem)
     Get
       If BindStarted = False Then
         System.Diagnostics.Debugger.Break()
@@ -50,17 +50,17 @@ Public Class SelteVel
   End Property
 
   Public Sub RENVEVIAListAdd(DisplayName As String, InternalName As String, value As Integer)
-    RENVEVIAList.Add(New RENVEVIAListPairItem(DisplayName, InternalName, value))
+    RENVEVIAList.Add(New AFTListPairItem(DisplayName, InternalName, value))
   End Sub
   Public Sub RENVEVIAListInsert(LineNum As Integer, DisplayName As String, InternalName As String, value As Integer)
-    RENVEVIAList.Insert(LineNum, New RENVEVIAListPairItem(DisplayName, InternalName, value))
+    RENVEVIAList.Insert(LineNum, New AFTListPairItem(DisplayName, InternalName, value))
   End Sub
 
 
   Public Function RENVEVIAListGetIndex(value As Integer) As Integer
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CType(Items(i), RENVEVIAListPairItem).Value = value Then
+      If CType(Items(i), AFTListPairItem).Value = value Then
         Return i
       End If
     Next
@@ -71,7 +71,7 @@ Public Class SelteVel
     For i = 0 To Items.Count - 1
       ' Exact, case-sensitive match on the internal name. RENVEVIAListGetValue and
       ' RENVEVIAListSetSelectedItem ignore case and surrounding spaces.
-      If CType(Items(i), RENVEVIAListPairItem).InternalName = InternalName Then
+      If CType(Items(i), AFTListPairItem).InternalName = InternalName Then
         Return i
       End If
     Next
@@ -80,8 +80,8 @@ Public Class SelteVel
   Public Function RENVEVIAListGetValue(InternalName As String) As Integer
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(CType(Items(i), RENVEVIAListPairItem).InternalName).Trim() = CommonStrings.ToUpperRENVEVIA(InternalName).Trim Then
-        Return CType(Items(i), RENVEVIAListPairItem).Value
+      If CommonStrings.ToUpperAFT(CType(Items(i), AFTListPairItem).InternalName).Trim() = CommonStrings.ToUpperAFT(InternalName).Trim Then
+        Return CType(Items(i), AFTListPairItem).Value
       End If
     Next
     Return -1
@@ -97,7 +97,7 @@ Public Class SelteVel
 
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(CustomName).Trim() = CommonStrings.ToUpperRENVEVIA(CType(Items(i), RENVEVIAListPairItem).Name).Trim Then
+      If CommonStrings.ToUpperAFT(CustomName).Trim() = CommonStrings.ToUpperAFT(CType(Items(i), AFTListPairItem).Name).Trim Then
         Me.SelectedItem = Items(i)
         Exit Sub
       End If
@@ -115,7 +115,7 @@ Public Class SelteVel
 
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If CommonStrings.ToUpperRENVEVIA(InternalName).Trim() = CommonStrings.ToUpperRENVEVIA(CType(Items(i), RENVEVIAListPairItem).InternalName).Trim Then
+      If CommonStrings.ToUpperAFT(InternalName).Trim() = CommonStrings.ToUpperAFT(CType(Items(i), AFTListPairItem).InternalName).Trim Then
         Me.SelectedItem = Items(i)
         Exit Sub
       End If
@@ -131,7 +131,7 @@ Public Class SelteVel
 
     Dim i As Integer
     For i = 0 To Items.Count - 1
-      If value = CType(Items(i), RENVEVIAListPairItem).Value Then
+      If value = CType(Items(i), AFTListPairItem).Value Then
         Me.SelectedItem = Items(i)
         Exit Sub
       End If
@@ -152,7 +152,7 @@ Public Class SelteVel
         Return ""
       Else
         ' Returned untrimmed, unlike RENVEVIAComboBox.RENVEVIAListSelectedNameText.
-        Return CType(Me.SelectedItem, RENVEVIAListPairItem).InternalName
+        Return CType(Me.SelectedItem, AFTListPairItem).InternalName
       End If
     Catch ex As Exception
       Return ""
@@ -166,7 +166,7 @@ Public Class SelteVel
       If CType(Me, System.Windows.Forms.ComboBox).SelectedIndex < 0 Then
         Return ""
       Else
-        Return CType(Me.SelectedItem, RENVEVIAListPairItem).Name
+        Return CType(Me.SelectedItem, AFTListPairItem).Name
       End If
     Catch ex As Exception
       Return ""
@@ -181,7 +181,7 @@ Public Class SelteVel
       If CType(Me, System.Windows.Forms.ComboBox).SelectedIndex < 0 Then
         Return -1
       Else
-        Return CType(Me.SelectedItem, RENVEVIAListPairItem).Value
+        Return CType(Me.SelectedItem, AFTListPairItem).Value
       End If
     Catch ex As Exception
       Return -1

@@ -721,17 +721,17 @@ Friend Class Separator
 
     End Function
 
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
 
         With LocalList
-            For Index As Integer = 0 To .AFTList.Count - 1
-                .SetItemChecked(Index, JctTypeMDParamIsSelected(LocalList.AFTList(Index).Value))
+            For Index As Integer = 0 To .RENVEVIAList.Count - 1
+                .SetItemChecked(Index, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(Index).Value))
             Next Index
         End With
 
     End Sub
 
-    Public Sub FillJctTypeMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef InsertLineNum As Short)
+    Public Sub FillJctTypeMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef InsertLineNum As Short)
 
         'This puts the menu entries in LocalList and then calls the code at the bottom of this sub to
         'modify the checked status
@@ -745,8 +745,8 @@ Friend Class Separator
         'selected by this optimization scenario
         With LocalList
             ' Items are only ever checked here, never unchecked, so earlier checks remain.
-            For Index = 0 To .AFTList.Count - 1
-                If MDParamIndex(LocalList.AFTList(Index).Value) > 0 Then .SetItemChecked(Index, True)
+            For Index = 0 To .RENVEVIAList.Count - 1
+                If MDParamIndex(LocalList.RENVEVIAList(Index).Value) > 0 Then .SetItemChecked(Index, True)
             Next Index
         End With
 

@@ -153,28 +153,28 @@ Partial Friend Class Separator_Form
     End Property
 
 
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIA.SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
     End Property
 
 
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIA.RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
     End Property
 
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIA.SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIA.SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -214,9 +214,9 @@ Partial Friend Class Separator_Form
     End Property
 
 
-    Public ReadOnly Property cTab_Specs() As RENVEVIA.RENVEVIATabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
         Get
-            Return New RENVEVIA.RENVEVIATabPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 

@@ -491,7 +491,7 @@ ErrorHandler:
 		PipeIdx = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
 		If PipeIdx > 0 Then
 			With CMB_SameAs
-				.AFTList.Insert(0, New AFTListItem With {.Name = "Parent Junction Data", .Value = PipeIdx})
+				.RENVEVIAList.Insert(0, New AFTListItem With {.Name = "Parent Junction Data", .Value = PipeIdx})
 			End With
 		End If
 		FillGrid = True
@@ -602,7 +602,7 @@ ErrorHandler:
 	Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
 		
 		' The list is display-only, so any selection is cleared at once.
-		If LST_Undefined.AFTList.Count > 0 Then LST_Undefined.SelectedIndex = -1
+		If LST_Undefined.RENVEVIAList.Count > 0 Then LST_Undefined.SelectedIndex = -1
 		
 	End Sub
 	

@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports System.Windows.Forms
 Imports DevExpress.Utils
-Imports HelpSource
+Imports CodeBase.HelpSource
 
 Partial Class Separator_Form
     Inherits System.Windows.Forms.Form

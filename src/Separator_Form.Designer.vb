@@ -1,23 +1,23 @@
 Partial Class Separator_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents GRD_Species As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TXT_FlowCheck As System.Windows.Forms.TextBox
     Public WithEvents CMB_FlowrateUnits As SelteVel
-    Public WithEvents CMB_SeparatorPipe As AFTComboBox
+    Public WithEvents CMB_SeparatorPipe As RENVEVIAComboBox
     Public WithEvents OPT_SeparatorType_3PipeInternal As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SeparatorType_2PipeExternal As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SeparatorType As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_SeparatorModel As AFTTabPage
+    Public WithEvents TAB_SeparatorModel As RENVEVIATabPage
     Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SpecialCondition_NoSeparation As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
@@ -29,7 +29,7 @@ Partial Class Separator_Form
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
     Public WithEvents FRM_InitialHead As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents CMB_IconSize As RENVEVIAComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
@@ -38,18 +38,18 @@ Partial Class Separator_Form
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As AFTTabPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As AFTListBox
+    Public WithEvents LST_CostsInfo As RENVEVIAListBox
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Optimize As System.Windows.Forms.GroupBox
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optimization As AFTTabPage
+    Public WithEvents TAB_Optimization As RENVEVIATabPage
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As AFTTabPage
+    Public WithEvents TAB_Notes As RENVEVIATabPage
 End Class

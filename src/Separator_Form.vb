@@ -72,7 +72,6 @@ Partial Friend Class Separator_Form
     Private Popup As Short
 
     'Local variables for the change multiple pump curve***
-    Private Property IsLoadingUnits As Boolean = False
     Private GridLeftShow As Single '***End of addition
 
     'To avoid error in speed and user unable to change pump characteristic.

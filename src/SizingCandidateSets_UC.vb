@@ -119,9 +119,9 @@ Friend Class SizingCandidateSets_UC
                         Else
                             cmdResp = "This common size broup is being used by " & CStr(NumPipesUsing) & " pipes."
                         End If
-                        .AFTListAdd(cmdResp)
-                        .AFTListAdd("If you delete this common size group, the pipes listed below will lose their size group data.")
-                        .AFTListAdd("")
+                        .RENVEVIAListAdd(cmdResp)
+                        .RENVEVIAListAdd("If you delete this common size group, the pipes listed below will lose their size group data.")
+                        .RENVEVIAListAdd("")
                     End With
                     .ShowOKCancelWithArray(PipesUsing, NumPipesUsing, False, False)
                 Else
@@ -1035,7 +1035,7 @@ Friend Class SizingCandidateSets_UC
                 Select Case ComponentData.PipeMaterialList(i).Geometry
                     ' Only materials with Geometry 0, 3 or 4 are offered.
                     Case 0, 3, 4
-                        .CMB_PipeMaterials.AFTListAdd(ComponentData.PipeMaterialList(i).Name, i)
+                        .CMB_PipeMaterials.RENVEVIAListAdd(ComponentData.PipeMaterialList(i).Name, i)
                 End Select
             Next
 
@@ -1225,11 +1225,11 @@ Friend Class SizingCandidateSets_UC
             For index = 1 To ComponentData.NumberOfPipeMaterials
                 Select Case ComponentData.PipeMaterialList(index).Geometry
                     Case 0, 3, 4
-                        .CMB_PipeMaterials.AFTListAdd(ComponentData.PipeMaterialList(index).Name, index)
+                        .CMB_PipeMaterials.RENVEVIAListAdd(ComponentData.PipeMaterialList(index).Name, index)
                 End Select
             Next
             .CMB_PipeMaterials.BindEnd()
-            .CMB_PipeMaterials.AFTListSetSelectedItem(CurrName, True)
+            .CMB_PipeMaterials.RENVEVIAListSetSelectedItem(CurrName, True)
             .MaterialName = CurrName
             .PreviousMaterialName = CurrName
 
@@ -1244,7 +1244,7 @@ Friend Class SizingCandidateSets_UC
                 ' List values are integers, so the size value from GetMaterialID_Feet is scaled by
                 ' 10000 and rounded by CInt, so "0.5" becomes 5000. Values above about 214748 do
                 ' not fit in an Integer.
-                .LST_PipeDataSet.AFTListAdd(MSize & ", " & mType, CInt(strID * MaxIntegerMultiplier))
+                .LST_PipeDataSet.RENVEVIAListAdd(MSize & ", " & mType, CInt(strID * MaxIntegerMultiplier))
             Next
             .LST_PipeDataSet.BindEnd()
 
@@ -1740,7 +1740,7 @@ Friend Class SizingCandidateSets_UC
                 If Me.GRD_SetApplication.RowData(i) < 0 Then
                     If Me.RowSelected(i) Then
                         PipeIndex = -1 * Me.GRD_SetApplication.RowData(i)
-                        ListIndex = .LST_ShowPipes.AFTListGetIndex(PipeIndex)
+                        ListIndex = .LST_ShowPipes.RENVEVIAListGetIndex(PipeIndex)
                         .LST_ShowPipes.SetItemChecked(ListIndex, True)
                     End If
                 End If
@@ -1754,7 +1754,7 @@ Friend Class SizingCandidateSets_UC
             For i = 0 To Me.GRD_SetApplication.Rows - 1
                 If Me.GRD_SetApplication.RowData(i) < 0 Then
                     PipeIndex = (-1 * Me.GRD_SetApplication.RowData(i))
-                    ListIndex = .LST_ShowPipes.AFTListGetIndex(PipeIndex)
+                    ListIndex = .LST_ShowPipes.RENVEVIAListGetIndex(PipeIndex)
                     If .LST_ShowPipes.GetItemChecked(ListIndex) Then
                         Me.RowSelected(i) = True
                     End If

@@ -2,7 +2,7 @@ Partial Class SizingConfigPanel_Form
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents SplitContainerControl1 As DevExpress.XtraEditors.SplitContainerControl
-    Friend WithEvents PNL_SizingButtonControl As RENVEVIAPanel
+    Friend WithEvents PNL_SizingButtonControl As AFTPanel
     Friend WithEvents SCL_SizingButtons As DevExpress.XtraEditors.XtraScrollableControl
     Friend WithEvents PNL_SizingButtonPanel As DevExpress.XtraBars.Docking2010.WindowsUIButtonPanel
     Friend WithEvents BTN_ButtonPanelLeft As System.Windows.Forms.Button
@@ -27,7 +27,7 @@ Partial Class SizingConfigPanel_Form
     Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
     Friend WithEvents BAR_SizingTools As DevExpress.XtraBars.Bar
     Friend WithEvents BTN_Lock As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents BTN_Undo As RENVEVIABarButtonItem
+    Friend WithEvents BTN_Undo As AFTBarButtonItem
     Friend WithEvents RepositoryItemTextEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
     Friend WithEvents RepositoryItemTextEdit5 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
     Friend WithEvents RepositoryItemZoomTrackBar3 As DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar

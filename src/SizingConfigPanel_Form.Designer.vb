@@ -65,7 +65,7 @@ Partial Class SizingConfigPanel_Form
         Me.GRP_CostDBs = New DevExpress.XtraNavBar.NavBarGroup()
         Me.GRP_Method = New DevExpress.XtraNavBar.NavBarGroup()
         Me.GRP_DDCs = New DevExpress.XtraNavBar.NavBarGroup()
-        Me.PNL_SizingButtonControl = New CodeBase.RENVEVIAPanel()
+        Me.PNL_SizingButtonControl = New CodeBase.AFTPanel()
         Me.SCL_SizingButtons = New DevExpress.XtraEditors.XtraScrollableControl()
         Me.PNL_SizingButtonPanel = New DevExpress.XtraBars.Docking2010.WindowsUIButtonPanel()
         Me.BTN_ButtonPanelLeft = New System.Windows.Forms.Button()
@@ -76,10 +76,10 @@ Partial Class SizingConfigPanel_Form
         Me.BarAndDockingController1 = New DevExpress.XtraBars.BarAndDockingController(Me.components)
         Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.BAR_SizingTools = New DevExpress.XtraBars.Bar()
-        Me.BTN_Undo = New CodeBase.RENVEVIABarButtonItem()
+        Me.BTN_Undo = New CodeBase.AFTBarButtonItem()
         Me.MNU_Undo = New DevExpress.XtraBars.PopupMenu(Me.components)
         Me.BarButtonItem1 = New DevExpress.XtraBars.BarButtonItem()
-        Me.BTN_Redo = New CodeBase.RENVEVIABarButtonItem()
+        Me.BTN_Redo = New CodeBase.AFTBarButtonItem()
         Me.MNU_Redo = New DevExpress.XtraBars.PopupMenu(Me.components)
         Me.BTN_Lock = New DevExpress.XtraBars.BarButtonItem()
         Me.BTN_LockAll = New DevExpress.XtraBars.BarButtonItem()
@@ -751,8 +751,8 @@ Partial Class SizingConfigPanel_Form
         Me.BTN_Undo.Delimiter = False
         Me.BTN_Undo.DropDownControl = Me.MNU_Undo
         Me.BTN_Undo.Id = 5
-        Me.BTN_Undo.Image = My.Resources.renvevia16_Undo
-        Me.BTN_Undo.ImageOptions.Image = My.Resources.renvevia16_Undo
+        Me.BTN_Undo.Image = My.Resources.aft16_Undo
+        Me.BTN_Undo.ImageOptions.Image = My.Resources.aft16_Undo
         Me.BTN_Undo.ImageOptions.ImageIndex = CType(resources.GetObject("BTN_Undo.ImageOptions.ImageIndex"), Integer)
         Me.BTN_Undo.ItemShortcut = New DevExpress.XtraBars.BarShortcut(CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Z), System.Windows.Forms.Keys))
         Me.BTN_Undo.Name = "BTN_Undo"
@@ -780,8 +780,8 @@ Partial Class SizingConfigPanel_Form
         Me.BTN_Redo.Delimiter = False
         Me.BTN_Redo.DropDownControl = Me.MNU_Redo
         Me.BTN_Redo.Id = 43
-        Me.BTN_Redo.Image = My.Resources.renvevia16_Redo
-        Me.BTN_Redo.ImageOptions.Image = My.Resources.renvevia16_Redo
+        Me.BTN_Redo.Image = My.Resources.aft16_Redo
+        Me.BTN_Redo.ImageOptions.Image = My.Resources.aft16_Redo
         Me.BTN_Redo.ItemShortcut = New DevExpress.XtraBars.BarShortcut(CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Y), System.Windows.Forms.Keys))
         Me.BTN_Redo.Name = "BTN_Redo"
         Me.BTN_Redo.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph

@@ -346,7 +346,7 @@ Partial Friend Class SizingCostDatabase_UC
 #End Region
 
 #Region " GRD_DBModify Event Handlers "
-    Private Sub PNL_ModifyDB_PanelContracted(p As RENVEVIAPanelXpand) Handles PNL_ModifyDB.PanelContracted
+    Private Sub PNL_ModifyDB_PanelContracted(p As AFTPanelXpand) Handles PNL_ModifyDB.PanelContracted
         'Buffer flag to prevent recursive invocation
         pnlClickFlag = True
 
@@ -362,7 +362,7 @@ Partial Friend Class SizingCostDatabase_UC
         pnlClickFlag = False
     End Sub
 
-    Private Sub PNL_ModifyDB_PanelExpanded(p As RENVEVIAPanelXpand) Handles PNL_ModifyDB.PanelExpanded
+    Private Sub PNL_ModifyDB_PanelExpanded(p As AFTPanelXpand) Handles PNL_ModifyDB.PanelExpanded
         'Buffer flag to prevent recursive invocation
         pnlClickFlag = True
 

@@ -21,15 +21,14 @@ Partial Friend Class SizingCostDatabase_UC
     Friend WithEvents TAB_ControlValves As System.Windows.Forms.TabPage
     Friend WithEvents TAB_GeneralJunctions As System.Windows.Forms.TabPage
 
-    Friend WithEvents PNL_AssignDB As RENVEVIAPanelXpand
+    Friend WithEvents PNL_AssignDB As AFTPanelXpand
     Friend WithEvents PNL_DRDefineControls As System.Windows.Forms.Panel
-    Friend WithEvents PNL_ModifyDB As RENVEVIAPanelXpand
+    Friend WithEvents PNL_ModifyDB As AFTPanelXpand
     Friend WithEvents SPL As System.Windows.Forms.Splitter
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents BTN_DurationUnits As System.Windows.Forms.Button
     Friend WithEvents BTN_MultipliersUnits As System.Windows.Forms.Button
     Friend WithEvents FRM_DBModify_Buttons As System.Windows.Forms.Panel
-    Friend WithEvents RenveviaPanel1 As RENVEVIAPanel
     Friend WithEvents TIM_Flash As System.Windows.Forms.Timer
     Friend WithEvents TT_DiscreteButtons As System.Windows.Forms.ToolTip
     Friend WithEvents CHK_Lock As System.Windows.Forms.CheckBox

@@ -34,7 +34,7 @@ Partial Class SizingDependentDesignCase_UC
         Me.LBL_Info = New System.Windows.Forms.Label()
         Me.PNL_Top = New System.Windows.Forms.Panel()
         Me.PNL_Info = New System.Windows.Forms.Panel()
-        Me.pnlHeader = New CodeBase.RENVEVIAPanel()
+        Me.pnlHeader = New CodeBase.AFTPanel()
         Me.LBL_SizeCostAssignment = New System.Windows.Forms.Label()
         Me.PNL_Grid = New System.Windows.Forms.Panel()
         Me.GRD_DepDesignCases = New CodeBase.DradaVan()
@@ -170,7 +170,7 @@ Partial Class SizingDependentDesignCase_UC
         Me.pnlHeader.Caption = ""
         Me.pnlHeader.Controls.Add(Me.LBL_SizeCostAssignment)
         Me.pnlHeader.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlHeader.FrameStyle = CodeBase.RENVEVIAPanel.FrameStyleEnum.FixedSingle
+        Me.pnlHeader.FrameStyle = CodeBase.AFTPanel.FrameStyleEnum.FixedSingle
         Me.pnlHeader.GradientAngle = 90.0!
         Me.pnlHeader.GradientButtonHoverDark = System.Drawing.Color.Bisque
         Me.pnlHeader.GradientButtonHoverLight = System.Drawing.Color.Bisque
@@ -255,7 +255,7 @@ Partial Class SizingDependentDesignCase_UC
     Friend WithEvents TAB_Pumps As System.Windows.Forms.TabPage
     Friend WithEvents TAB_ControlValves As System.Windows.Forms.TabPage
     Friend WithEvents TAB_GeneralJunctions As System.Windows.Forms.TabPage
-    Friend WithEvents pnlHeader As CodeBase.RENVEVIAPanel
+    Friend WithEvents pnlHeader As CodeBase.AFTPanel
     Friend WithEvents LBL_SizeCostAssignment As System.Windows.Forms.Label
     Friend WithEvents GRD_DepDesignCases As CodeBase.DradaVan
     Friend WithEvents Panel1 As Panel

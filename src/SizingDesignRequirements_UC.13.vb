@@ -187,11 +187,11 @@ Partial Friend Class SizingDesignRequirements_UC
             Else
                 Select Case SelectedColumn
                     Case grdDRColEnum.grdDRColValueUnits
-                        .ConstraintSet(LocalDRIndex).ConstraintUnits(1) = GetAFTInternalUnit(.ConstraintSet(LocalDRIndex).ConstraintUnitType(1), CMB_DesignReqEditor.SelectedItem)
+                        .ConstraintSet(LocalDRIndex).ConstraintUnits(1) = GetRENVEVIAInternalUnit(.ConstraintSet(LocalDRIndex).ConstraintUnitType(1), CMB_DesignReqEditor.SelectedItem)
                     Case Else 'SelectedColumn = grdDRColEnum.grdDRColParameter
                         ' The units text is read from grid row LocalDRIndex, so the requirement
                         ' set index and its grid row must line up.
-                        .ConstraintSet(LocalDRIndex).ConstraintUnits(1) = GetAFTInternalUnit(.ConstraintSet(LocalDRIndex).ConstraintUnitType(1), GRD_DesignRequirements.TextMatrix(LocalDRIndex, grdDRColEnum.grdDRColValueUnits))
+                        .ConstraintSet(LocalDRIndex).ConstraintUnits(1) = GetRENVEVIAInternalUnit(.ConstraintSet(LocalDRIndex).ConstraintUnitType(1), GRD_DesignRequirements.TextMatrix(LocalDRIndex, grdDRColEnum.grdDRColValueUnits))
                 End Select
             End If
         End With

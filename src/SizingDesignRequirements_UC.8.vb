@@ -481,13 +481,13 @@ Friend Partial Class SizingDesignRequirements_UC
                         Else
                             ConstraintOrConstraints = "This design requirement is being used by " & PipeUseListNumPipesWithConstraint & " pipes."
                         End If
-                        .AFTListAdd(ConstraintOrConstraints)
-                        .AFTListAdd("If you delete this design requirement, the pipes listed below will no longer have this design requirement.")
-                        .AFTListAdd("")
+                        .RENVEVIAListAdd(ConstraintOrConstraints)
+                        .RENVEVIAListAdd("If you delete this design requirement, the pipes listed below will no longer have this design requirement.")
+                        .RENVEVIAListAdd("")
                     End With
                     .ShowOKCancelWithArray(PipeUseList, PipeUseListNumPipesWithConstraint, False, False)
                 Else
-                    DeleteInfo.LST_Info.AFTListAdd("No pipes are using this design requirement.")
+                    DeleteInfo.LST_Info.RENVEVIAListAdd("No pipes are using this design requirement.")
                     .ShowOKCancel()
                 End If
                 DeleteResult = .ShowDialog(Me)

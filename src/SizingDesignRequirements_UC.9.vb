@@ -68,22 +68,22 @@ Partial Friend Class SizingDesignRequirements_UC
                 If JctCount > 0 Then
                     If JctCount = 1 Then
                         With .LST_Info
-                            .AFTListAdd("This design requirement is being used by 1 compressor/fan.")
+                            .RENVEVIAListAdd("This design requirement is being used by 1 compressor/fan.")
                         End With
                     Else
                         With .LST_Info
-                            .AFTListAdd("This design requirement is being used by " & JctCount & " compressors/fans.")
+                            .RENVEVIAListAdd("This design requirement is being used by " & JctCount & " compressors/fans.")
                         End With
                     End If
                     With .LST_Info
-                        .AFTListAdd("If you delete this design requirement, the compressors/fans listed below will no longer have this design requirement.")
-                        .AFTListAdd("")
+                        .RENVEVIAListAdd("If you delete this design requirement, the compressors/fans listed below will no longer have this design requirement.")
+                        .RENVEVIAListAdd("")
                     End With
                     ' The count is passed with the array so only elements 1 to JctCount are
                     ' listed.
                     .ShowOKCancelWithArray(PrimaryLine, JctCount)
                 Else
-                    .LST_Info.AFTListAdd("No compressors/fans are using this design requirement.")
+                    .LST_Info.RENVEVIAListAdd("No compressors/fans are using this design requirement.")
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)
@@ -182,20 +182,20 @@ Partial Friend Class SizingDesignRequirements_UC
                 If JctCount > 0 Then
                     If JctCount = 1 Then
                         With .LST_Info
-                            .AFTListAdd("This design requirement is being used by 1 control valve.")
+                            .RENVEVIAListAdd("This design requirement is being used by 1 control valve.")
                         End With
                     Else
                         With .LST_Info
-                            .AFTListAdd("This design requirement is being used by " & JctCount & " control valves.")
+                            .RENVEVIAListAdd("This design requirement is being used by " & JctCount & " control valves.")
                         End With
                     End If
                     With .LST_Info
-                        .AFTListAdd("If you delete this design requirement, the control valves listed below will no longer have this design requirement.")
-                        .AFTListAdd("")
+                        .RENVEVIAListAdd("If you delete this design requirement, the control valves listed below will no longer have this design requirement.")
+                        .RENVEVIAListAdd("")
                     End With
                     .ShowOKCancelWithArray(PrimaryLine, JctCount)
                 Else
-                    .LST_Info.AFTListAdd("No control valves are using this design requirement.")
+                    .LST_Info.RENVEVIAListAdd("No control valves are using this design requirement.")
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)
@@ -287,20 +287,20 @@ Partial Friend Class SizingDesignRequirements_UC
                 If jctCount > 0 Then
                     If jctCount = 1 Then
                         With .LST_Info
-                            .AFTListAdd("This design requirement is being used by 1 junction.")
+                            .RENVEVIAListAdd("This design requirement is being used by 1 junction.")
                         End With
                     Else
                         With .LST_Info
-                            .AFTListAdd("This design requirement is being used by " & jctCount & " junctions.")
+                            .RENVEVIAListAdd("This design requirement is being used by " & jctCount & " junctions.")
                         End With
                     End If
                     With .LST_Info
-                        .AFTListAdd("If you delete this design requirement, the junctions listed below will no longer have this design requirement.")
-                        .AFTListAdd("")
+                        .RENVEVIAListAdd("If you delete this design requirement, the junctions listed below will no longer have this design requirement.")
+                        .RENVEVIAListAdd("")
                     End With
                     .ShowOKCancelWithArray(PrimaryLine, jctCount)
                 Else
-                    .LST_Info.AFTListAdd("No junctions are using this design requirement.")
+                    .LST_Info.RENVEVIAListAdd("No junctions are using this design requirement.")
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)

@@ -20,7 +20,7 @@ Partial Class SizingDesignRequirements_UC
         Me.TAB_ControlValves = New System.Windows.Forms.TabPage()
         Me.TAB_GeneralJunctions = New System.Windows.Forms.TabPage()
         Me.PNL_DR = New System.Windows.Forms.Panel()
-        Me.PNL_AssignDR = New CodeBase.RENVEVIAPanelXpand()
+        Me.PNL_AssignDR = New CodeBase.AFTPanelXpand()
         Me.PNL_DRAssignControls = New System.Windows.Forms.Panel()
         Me.GRD_DesignReqApplication = New CodeBase.DradaVan()
         Me.FRM_AssignDR_Buttons = New System.Windows.Forms.Panel()
@@ -31,10 +31,10 @@ Partial Class SizingDesignRequirements_UC
         Me.PIC_ObjType = New System.Windows.Forms.PictureBox()
         Me.LBL_ShownDRCount = New System.Windows.Forms.Label()
         Me.SPL_DR = New System.Windows.Forms.Splitter()
-        Me.PNL_DefineDR = New CodeBase.RENVEVIAPanelXpand()
+        Me.PNL_DefineDR = New CodeBase.AFTPanelXpand()
         Me.PNL_DRDefineControls = New System.Windows.Forms.Panel()
         Me.GRD_DesignRequirements = New CodeBase.DradaVan()
-        Me.FRM_DefineDR_Buttons = New CodeBase.RENVEVIAPanel()
+        Me.FRM_DefineDR_Buttons = New CodeBase.AFTPanel()
         Me.LBL_DRInfo = New System.Windows.Forms.Label()
         Me.BTN_NewDR = New System.Windows.Forms.Button()
         Me.BTN_RenameDR = New System.Windows.Forms.Button()
@@ -436,7 +436,7 @@ Partial Class SizingDesignRequirements_UC
         Me.FRM_DefineDR_Buttons.Controls.Add(Me.BTN_DeleteDR)
         Me.FRM_DefineDR_Buttons.Controls.Add(Me.BTN_DuplicateDR)
         Me.FRM_DefineDR_Buttons.Dock = System.Windows.Forms.DockStyle.Top
-        Me.FRM_DefineDR_Buttons.FrameStyle = CodeBase.RENVEVIAPanel.FrameStyleEnum.FixedSingle
+        Me.FRM_DefineDR_Buttons.FrameStyle = CodeBase.AFTPanel.FrameStyleEnum.FixedSingle
         Me.FRM_DefineDR_Buttons.GradientAngle = 90!
         Me.FRM_DefineDR_Buttons.GradientButtonHoverDark = System.Drawing.SystemColors.Control
         Me.FRM_DefineDR_Buttons.GradientButtonHoverLight = System.Drawing.SystemColors.Control

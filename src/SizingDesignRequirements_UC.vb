@@ -36,11 +36,11 @@ Partial Friend Class SizingDesignRequirements_UC
     Friend WithEvents TAB_Pumps As System.Windows.Forms.TabPage
     Friend WithEvents TAB_ControlValves As System.Windows.Forms.TabPage
     Friend WithEvents TAB_GeneralJunctions As System.Windows.Forms.TabPage
-    Friend WithEvents PNL_DefineDR As RENVEVIAPanelXpand
-    Friend WithEvents PNL_AssignDR As RENVEVIAPanelXpand
+    Friend WithEvents PNL_DefineDR As AFTPanelXpand
+    Friend WithEvents PNL_AssignDR As AFTPanelXpand
     Friend WithEvents PNL_DR As Panel
     Friend WithEvents SPL_DR As Splitter
-    Friend WithEvents FRM_DefineDR_Buttons As RENVEVIAPanel
+    Friend WithEvents FRM_DefineDR_Buttons As AFTPanel
     Friend WithEvents FRM_AssignDR_Buttons As Panel
     Friend WithEvents PNL_DRAssignControls As Panel
     Friend WithEvents PNL_DRDefineControls As Panel

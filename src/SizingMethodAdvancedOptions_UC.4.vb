@@ -18,7 +18,7 @@ Partial Friend Class SizingMethodAdvancedOptions_UC
 
         CMB_DebugSeparator.Enabled = CHK_TextDebug.Checked
         If CHK_TextDebug.Checked And CMB_DebugSeparator.SelectedIndex = -1 Then CMB_DebugSeparator.SelectedIndex = 0
-        OptimizationData.UpdateRENVEVIADebugFileDescription()
+        OptimizationData.UpdateAFTDebugFileDescription()
         If CHK_TextDebug.Checked Then
             OptimizationData.DOTCtrlData(19).ParamVal = CMB_DebugSeparator.SelectedValue + 1
         Else

@@ -1,5 +1,5 @@
 #Region "Imports Statements"
-Imports Optimization_Mod
+Imports CodeBase.Optimization_Mod
 Imports System.Windows.Forms
 #End Region
 

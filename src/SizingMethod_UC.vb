@@ -61,27 +61,27 @@ Friend Class SizingMethod_UC
         If ((LST_OptimizationMethod.Items.Count = 0) Or (LST_OptimizationMethod.Items.Count = NumExpectedMethods)) AndAlso OPT_Continuous.Checked Then
             'Note this only gets hit if discrete not checked
             LST_OptimizationMethod.BindStart()
-            LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodMMFD, False) & " (MMFD)", optMethodEnum.optMethodMMFD)
-            If ShowOnlyCommonMethods = False Then LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSLP, False) & " (SLP)", optMethodEnum.optMethodSLP)
-            LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSQP, False) & " (SQP)", optMethodEnum.optMethodSQP)
-            LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodPenalty, False) & " (SU)", optMethodEnum.optMethodPenalty)
+            LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodMMFD, False) & " (MMFD)", optMethodEnum.optMethodMMFD)
+            If ShowOnlyCommonMethods = False Then LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSLP, False) & " (SLP)", optMethodEnum.optMethodSLP)
+            LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSQP, False) & " (SQP)", optMethodEnum.optMethodSQP)
+            LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodPenalty, False) & " (SU)", optMethodEnum.optMethodPenalty)
             LST_OptimizationMethod.BindEnd()
         ElseIf ((LST_OptimizationMethod.Items.Count = 0) Or (LST_OptimizationMethod.Items.Count = NumExpectedMethods)) AndAlso OPT_Discrete.Checked Then
             LST_OptimizationMethod.BindStart()
-            LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodGA, False) & " (GA)", optMethodEnum.optMethodGA)
-            LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodMMFD, False) & " (MMFD)", optMethodEnum.optMethodMMFD)
-            If ShowOnlyCommonMethods = False Then LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSLP, False) & " (SLP)", optMethodEnum.optMethodSLP)
-            LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSQP, False) & " (SQP)", optMethodEnum.optMethodSQP)
-            LST_OptimizationMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodPenalty, False) & " (SU)", optMethodEnum.optMethodPenalty)
+            LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodGA, False) & " (GA)", optMethodEnum.optMethodGA)
+            LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodMMFD, False) & " (MMFD)", optMethodEnum.optMethodMMFD)
+            If ShowOnlyCommonMethods = False Then LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSLP, False) & " (SLP)", optMethodEnum.optMethodSLP)
+            LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSQP, False) & " (SQP)", optMethodEnum.optMethodSQP)
+            LST_OptimizationMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodPenalty, False) & " (SU)", optMethodEnum.optMethodPenalty)
             LST_OptimizationMethod.BindEnd()
             ' This list is built only once, while empty. Its values are the variant enums, so a
             ' selection can be stored in Method directly.
             If LST_InitialContinuousMethod.Items.Count = 0 Then
                 LST_InitialContinuousMethod.BindStart()
-                LST_InitialContinuousMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodMMFD, False) & " (MMFD)", optMethodEnum.optMethodMMFD6)
-                If ShowOnlyCommonMethods = False Then LST_InitialContinuousMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSLP, False) & " (SLP)", optMethodEnum.optMethodSLP8)
-                LST_InitialContinuousMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSQP, False) & " (SQP)", optMethodEnum.optMethodSQP7)
-                LST_InitialContinuousMethod.AFTListAdd(GetOptimizationMethodText(optMethodEnum.optMethodPenalty, False) & " (SU)", optMethodEnum.optMethodPenalty9)
+                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodMMFD, False) & " (MMFD)", optMethodEnum.optMethodMMFD6)
+                If ShowOnlyCommonMethods = False Then LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSLP, False) & " (SLP)", optMethodEnum.optMethodSLP8)
+                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSQP, False) & " (SQP)", optMethodEnum.optMethodSQP7)
+                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodPenalty, False) & " (SU)", optMethodEnum.optMethodPenalty9)
                 LST_InitialContinuousMethod.BindEnd()
             End If
         End If
@@ -92,23 +92,23 @@ Friend Class SizingMethod_UC
         Select Case CurrentMethod
             Case optMethodEnum.optMethodGA
                 If OPT_Discrete.Checked = False AndAlso CHK_StartWithContinuous.Checked = False Then
-                    LST_OptimizationMethod.AFTListSetSelectedItem(optMethodEnum.optMethodMMFD, True)
+                    LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodMMFD, True)
                 Else
-                    LST_OptimizationMethod.AFTListSetSelectedItem(CurrentMethod, True)
+                    LST_OptimizationMethod.RENVEVIAListSetSelectedItem(CurrentMethod, True)
                 End If
             Case optMethodEnum.optMethodMMFD6, optMethodEnum.optMethodSQP7, optMethodEnum.optMethodSLP8, optMethodEnum.optMethodPenalty9
                 If OPT_Discrete.Checked = False Then
-                    LST_OptimizationMethod.AFTListSetSelectedItem(optMethodEnum.optMethodMMFD, True)
+                    LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodMMFD, True)
                 Else
                     If CHK_StartWithContinuous.Checked Then
-                        LST_OptimizationMethod.AFTListSetSelectedItem(optMethodEnum.optMethodGA, True)
-                        LST_InitialContinuousMethod.AFTListSetSelectedItem(CurrentMethod, True)
+                        LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodGA, True)
+                        LST_InitialContinuousMethod.RENVEVIAListSetSelectedItem(CurrentMethod, True)
                     Else
-                        LST_OptimizationMethod.AFTListSetSelectedItem(optMethodEnum.optMethodGA, True)
+                        LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodGA, True)
                     End If
                 End If
             Case Else
-                LST_OptimizationMethod.AFTListSetSelectedItem(CurrentMethod, True)
+                LST_OptimizationMethod.RENVEVIAListSetSelectedItem(CurrentMethod, True)
         End Select
         AdvancedControlsUC.ArrangeAdvancedOptionControls()
         ' Refresh the count so the next call compares against the list just built.
@@ -140,7 +140,7 @@ Friend Class SizingMethod_UC
         LoadOptMethods()
         Select Case OptimizationData.Method
             Case optMethodEnum.optMethodGA
-                LST_OptimizationMethod.AFTListSetSelectedItem(OptimizationData.Method, True)
+                LST_OptimizationMethod.RENVEVIAListSetSelectedItem(OptimizationData.Method, True)
                 ' Place the button 10 below the initial list and the frame 10 below the button.
                 ' With the designer layout the list ends at 214, so the button top is 224 and the
                 ' frame height is 257.
@@ -149,16 +149,16 @@ Friend Class SizingMethod_UC
             Case optMethodEnum.optMethodMMFD6, optMethodEnum.optMethodSQP7, optMethodEnum.optMethodSLP8, optMethodEnum.optMethodPenalty9
                 ' Setting the checkbox here raises CheckedChanged, but that handler exits while
                 ' LoadFlag is set, so the stored continuous variant is not overwritten with MMFD6.
-                LST_OptimizationMethod.AFTListSetSelectedItem(optMethodEnum.optMethodGA, True)
+                LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodGA, True)
                 CHK_StartWithContinuous.Visible = True
                 CHK_StartWithContinuous.Checked = True
                 LST_InitialContinuousMethod.Enabled = True
                 LST_InitialContinuousMethod.Visible = True
-                LST_InitialContinuousMethod.AFTListSetSelectedItem(OptimizationData.Method, True)
+                LST_InitialContinuousMethod.RENVEVIAListSetSelectedItem(OptimizationData.Method, True)
                 BTN_SuggestMethod.Top = LST_InitialContinuousMethod.Bottom + 10
                 FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
             Case Else
-                LST_OptimizationMethod.AFTListSetSelectedItem(OptimizationData.Method, True)
+                LST_OptimizationMethod.RENVEVIAListSetSelectedItem(OptimizationData.Method, True)
                 BTN_SuggestMethod.Top = LST_OptimizationMethod.Bottom + 10
                 FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
                 CHK_StartWithContinuous.Visible = False
@@ -192,13 +192,13 @@ Friend Class SizingMethod_UC
     Private Sub LST_OptimizationMethod_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LST_OptimizationMethod.SelectedIndexChanged
         If LoadFlag Then Exit Sub
         If LST_OptimizationMethod.SelectedIndex <> -1 Then
-            If LST_OptimizationMethod.SelectedIndex >= 0 And LST_OptimizationMethod.AFTListSelectedValue() <> optMethodEnum.optMethodGA Then
+            If LST_OptimizationMethod.SelectedIndex >= 0 And LST_OptimizationMethod.RENVEVIAListSelectedValue() <> optMethodEnum.optMethodGA Then
                 CHK_StartWithContinuous.Enabled = False : LST_InitialContinuousMethod.Enabled = False
                 CHK_StartWithContinuous.Visible = False : LST_InitialContinuousMethod.Visible = False
                 BTN_SuggestMethod.Top = LST_OptimizationMethod.Bottom + 10
                 FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
-                OptimizationData.Method = LST_OptimizationMethod.AFTListSelectedValue
-            ElseIf LST_OptimizationMethod.AFTListSelectedValue() = optMethodEnum.optMethodGA Then
+                OptimizationData.Method = LST_OptimizationMethod.RENVEVIAListSelectedValue
+            ElseIf LST_OptimizationMethod.RENVEVIAListSelectedValue() = optMethodEnum.optMethodGA Then
                 LST_InitialContinuousMethod.Enabled = False
                 CHK_StartWithContinuous.Enabled = True
                 CHK_StartWithContinuous.Visible = True : LST_InitialContinuousMethod.Visible = True
@@ -207,7 +207,7 @@ Friend Class SizingMethod_UC
                 CHK_StartWithContinuous.Checked = False
                 BTN_SuggestMethod.Top = LST_InitialContinuousMethod.Bottom + 10
                 FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
-                OptimizationData.Method = LST_OptimizationMethod.AFTListSelectedValue
+                OptimizationData.Method = LST_OptimizationMethod.RENVEVIAListSelectedValue
             End If
             AdvancedControlsUC.ArrangeAdvancedOptionControls()
             FORMSizingPanel.SetModelSaveFlag()
@@ -216,7 +216,7 @@ Friend Class SizingMethod_UC
     Private Sub LST_InitialContinuousMethod_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LST_InitialContinuousMethod.SelectedIndexChanged
         If LoadFlag Then Exit Sub
         ' Store the variant value itself, which encodes GA started from that continuous method.
-        If LST_InitialContinuousMethod.SelectedIndex >= 0 Then OptimizationData.Method = LST_InitialContinuousMethod.AFTListSelectedValue()
+        If LST_InitialContinuousMethod.SelectedIndex >= 0 Then OptimizationData.Method = LST_InitialContinuousMethod.RENVEVIAListSelectedValue()
         AdvancedControlsUC.ArrangeAdvancedOptionControls()
         FORMSizingPanel.SetModelSaveFlag()
     End Sub
@@ -241,7 +241,7 @@ Friend Class SizingMethod_UC
             LoadOptMethods()
             ' Continuous sizing never offers GA. Calling the selection handler directly then
             ' updates visibility and the stored method; during load it exits early.
-            LST_OptimizationMethod.AFTDeleteItem(optMethodEnum.optMethodGA)
+            LST_OptimizationMethod.RENVEVIADeleteItem(optMethodEnum.optMethodGA)
             LST_OptimizationMethod_SelectedIndexChanged(Nothing, Nothing)
             FORMSizingPanel.OptLevelChanged()
             If LoadFlag = False Then FORMSizingPanel.SetModelSaveFlag()
@@ -289,12 +289,12 @@ Friend Class SizingMethod_UC
             LST_InitialContinuousMethod.Enabled = True
             ' Checking the box defaults to MMFD6 and stores it at once, so Method is never left as
             ' plain GA while the box is checked.
-            LST_InitialContinuousMethod.AFTListSetSelectedItem(optMethodEnum.optMethodMMFD6, True)
-            OptimizationData.Method = LST_InitialContinuousMethod.AFTListSelectedValue()
+            LST_InitialContinuousMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodMMFD6, True)
+            OptimizationData.Method = LST_InitialContinuousMethod.RENVEVIAListSelectedValue()
         Else
             ' Unchecking falls back to the main list selection, which is GA while this checkbox is
             ' visible.
-            OptimizationData.Method = LST_OptimizationMethod.AFTListSelectedValue()
+            OptimizationData.Method = LST_OptimizationMethod.RENVEVIAListSelectedValue()
             LST_InitialContinuousMethod.Enabled = False
             LST_InitialContinuousMethod.ClearSelected()
         End If
@@ -323,7 +323,7 @@ Friend Class SizingMethod_UC
                 OptimizationData.Method = NewMethod
                 ' Selecting the item raises the list's SelectedIndexChanged, which updates layout
                 ' and sets the save flag.
-                LST_OptimizationMethod.AFTListSetSelectedItem(NewMethod, True)
+                LST_OptimizationMethod.RENVEVIAListSetSelectedItem(NewMethod, True)
             Else
                 'Do nothing             
             End If

@@ -27,7 +27,7 @@ Partial Class SizingObjective_UC
     Public WithEvents LBL_Life As System.Windows.Forms.Label
     Public WithEvents FRM_Objective As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Obj_Monetary As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_MinOrMax As CodeBase.AFTComboBox
+    Public WithEvents CMB_MinOrMax As CodeBase.RENVEVIAComboBox
     Public WithEvents OPT_Obj_PipeAndFluidWeight As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Obj_PipeWeight As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Obj_SurfaceArea As System.Windows.Forms.RadioButton

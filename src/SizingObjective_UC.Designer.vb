@@ -32,7 +32,7 @@ Partial Friend Class SizingObjective_UC
         Me.FRM_Objective = New System.Windows.Forms.GroupBox()
         Me.LBL_MaxWarning = New System.Windows.Forms.Label()
         Me.OPT_Obj_Monetary = New System.Windows.Forms.RadioButton()
-        Me.CMB_MinOrMax = New CodeBase.AFTComboBox()
+        Me.CMB_MinOrMax = New CodeBase.RENVEVIAComboBox()
         Me.OPT_Obj_PipeAndFluidWeight = New System.Windows.Forms.RadioButton()
         Me.OPT_Obj_PipeWeight = New System.Windows.Forms.RadioButton()
         Me.OPT_Obj_SurfaceArea = New System.Windows.Forms.RadioButton()

@@ -535,7 +535,7 @@ Partial Friend Class SizingSummary_Form
 
         ' Images are added in this order, which sets their indexes 0 to 4. This must happen before
         ' SetOptSummaryImages.
-        IML_SSTab.Images.Add(My.Resources.renvevia16_Tree_View_New)
+        IML_SSTab.Images.Add(My.Resources.aft16_Tree_View_New)
         IML_SSTab.Images.Add(My.Resources.Sizing_16x16_ShowStatus)
         IML_SSTab.Images.Add(My.Resources.Sizing_16x16_CandSets)
         IML_SSTab.Images.Add(My.Resources.Sizing_16x16_DesignReq)

@@ -488,7 +488,6 @@ Partial Friend Class SizingSummary_Form
         Catch ex As Exception
         End Try
     End Sub
-    Friend Property tb_ZoomGlobalTrackEnable As Boolean
     Public Sub ZoomEnd(vw As GoView)
 
         Try

@@ -251,7 +251,7 @@ Public Class SkyfallPhysics
                     JctIndex = localRNG.Next(0, GlobalDeclarations.MaxJctIndex)
                     If Jcts(JctIndex).GoJunction.Visible Then
                         Jcts(JctIndex).GoJunction.Visible = False
-                        Jcts(JctIndex).GoJunction.RENVEVIALabel.Visible = False
+                        Jcts(JctIndex).GoJunction.AFTLabel.Visible = False
                         numJctsDisappeared += 1
                         totalNumJctsRemoved += 1
                         SkyfallRenderer.localMaxJctIndex -= 1
@@ -312,17 +312,17 @@ Public Class SkyfallPhysics
             jct = GlobalDeclarations.JctObj(JctIndex)
             ' Each pipe is unhooked from the junction's port at both ends, so pipes and junctions
             ' can be moved apart.
-            For Each link As RENVEVIAView_Pipe In jct.GoJunction.SourceLinks
+            For Each link As AFTView_Pipe In jct.GoJunction.SourceLinks
                 jct.GoJunction.Port.RemoveLink(link)
                 link.ToPort = Nothing
             Next
 
-            For Each link As RENVEVIAView_Pipe In jct.GoJunction.DestinationLinks
+            For Each link As AFTView_Pipe In jct.GoJunction.DestinationLinks
                 jct.GoJunction.Port.RemoveLink(link)
                 link.FromPort = Nothing
             Next
 
-            jct.GoJunction.RENVEVIAJunction.RemoveAllPipes(False, False)
+            jct.GoJunction.AFTJunction.RemoveAllPipes(False, False)
 
             Jcts.Add(jct)
         Next

@@ -37,7 +37,7 @@ Partial Class SolutionProgress_Form
 	Public WithEvents LBL_CostHeader As System.Windows.Forms.Label
 	Public WithEvents LBL_Optimization As System.Windows.Forms.Label
 	Public WithEvents LBL_BestCostHeader As System.Windows.Forms.Label
-	Public WithEvents FRM_OptIter As CodeBase.RENVEVIAPanel
+	Public WithEvents FRM_OptIter As CodeBase.AFTPanel
     Public WithEvents TXT_TH_Out_Rel As System.Windows.Forms.TextBox
     Public WithEvents TXT_TH_Out_Abs As System.Windows.Forms.TextBox
     Public WithEvents TXT_TH_Iter As System.Windows.Forms.TextBox
@@ -127,7 +127,7 @@ Partial Class SolutionProgress_Form
         Me.LBL_TolAbs = New System.Windows.Forms.Label
         Me.LBL_Iter = New System.Windows.Forms.Label
         Me.LBL_TolRel = New System.Windows.Forms.Label
-        Me.FRM_OptIter = New CodeBase.RENVEVIAPanel
+        Me.FRM_OptIter = New CodeBase.AFTPanel
         Me.TXT_Cost = New System.Windows.Forms.TextBox
         Me.TXT_Opt_Iter = New System.Windows.Forms.TextBox
         Me.TXT_BestCost = New System.Windows.Forms.TextBox
@@ -192,7 +192,7 @@ Partial Class SolutionProgress_Form
         '
         Me.BTN_SlowRunWarning.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_SlowRunWarning.FlatAppearance.BorderSize = 0
-        Me.BTN_SlowRunWarning.Image = My.Resources.Resources.renvevia16_warning_redTriangle
+        Me.BTN_SlowRunWarning.Image = My.Resources.Resources.aft16_warning_redTriangle
         Me.BTN_SlowRunWarning.ImageAlign = System.Drawing.ContentAlignment.TopLeft
         Me.BTN_SlowRunWarning.Location = New System.Drawing.Point(600, 40)
         Me.BTN_SlowRunWarning.Name = "BTN_SlowRunWarning"
@@ -310,7 +310,7 @@ Partial Class SolutionProgress_Form
         Me.BTN_ViewGraphs.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ViewGraphs.Enabled = False
         Me.BTN_ViewGraphs.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ViewGraphs.Image = My.Resources.Resources.renvevia16_chart_curve
+        Me.BTN_ViewGraphs.Image = My.Resources.Resources.aft16_chart_curve
         Me.BTN_ViewGraphs.Location = New System.Drawing.Point(292, 4)
         Me.BTN_ViewGraphs.Name = "BTN_ViewGraphs"
         Me.BTN_ViewGraphs.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -327,7 +327,7 @@ Partial Class SolutionProgress_Form
         Me.BTN_ViewOutput.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ViewOutput.Enabled = False
         Me.BTN_ViewOutput.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ViewOutput.Image = My.Resources.Resources.renvevia16_Datasheet_View
+        Me.BTN_ViewOutput.Image = My.Resources.Resources.aft16_Datasheet_View
         Me.BTN_ViewOutput.Location = New System.Drawing.Point(514, 4)
         Me.BTN_ViewOutput.Name = "BTN_ViewOutput"
         Me.BTN_ViewOutput.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -344,7 +344,7 @@ Partial Class SolutionProgress_Form
         Me.BTN_ViewWorkspace.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ViewWorkspace.Enabled = False
         Me.BTN_ViewWorkspace.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ViewWorkspace.Image = My.Resources.Resources.renvevia16_hammer
+        Me.BTN_ViewWorkspace.Image = My.Resources.Resources.aft16_hammer
         Me.BTN_ViewWorkspace.Location = New System.Drawing.Point(403, 4)
         Me.BTN_ViewWorkspace.Name = "BTN_ViewWorkspace"
         Me.BTN_ViewWorkspace.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1144,7 +1144,7 @@ Partial Class SolutionProgress_Form
         '
         'IMG_SlowRunWarning
         '
-        Me.IMG_SlowRunWarning.Image = My.Resources.Resources.renvevia16_warning_redTriangle
+        Me.IMG_SlowRunWarning.Image = My.Resources.Resources.aft16_warning_redTriangle
         Me.IMG_SlowRunWarning.Location = New System.Drawing.Point(604, 43)
         Me.IMG_SlowRunWarning.Name = "IMG_SlowRunWarning"
         Me.IMG_SlowRunWarning.Size = New System.Drawing.Size(21, 20)

@@ -511,7 +511,7 @@ Friend Class SolutionProgress_Form
         FRM_SolverControls.BorderStyle = BorderStyle.None
 
         If Not ViewerVersion Then
-            IMG_AppIcon.Image = My.Resources.RENVEVIA_Arrow_64x64_png
+            IMG_AppIcon.Image = My.Resources.AFT_Arrow_64x64_png
         End If
 
         MakeTextBoxesReadOnly()

@@ -101,7 +101,7 @@ Partial Module SolveMod
 
         ' Only the IR numbers and the count are passed, in the same 1-based order as
         ' PureFluidNames and PureFluidNameAlias.
-        Chempak.RENVEVIASetupChempak(PathObj(scPaths.scPath_DBOutputOnly).CurrentPath, PureFluidIR, NumberOfPureFluids)
+        Chempak.AFTSetupChempak(PathObj(scPaths.scPath_DBOutputOnly).CurrentPath, PureFluidIR, NumberOfPureFluids)
 
     End Sub
 

@@ -164,7 +164,7 @@ Partial Module SolveMod
                 'hide the tab until the grid has been filled in properly
                 .Visible = False
 
-                Dim GridTab As New AFTTabPage
+                Dim GridTab As New RENVEVIATabPage
                 With GridTab
                     .Name = "Pipe_Output_Table"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipes", "", "", "", "", "", "")
@@ -174,7 +174,7 @@ Partial Module SolveMod
                 End With
                 .TabPages.Add(GridTab)
 
-                Dim GridTab2 As New AFTTabPage
+                Dim GridTab2 As New RENVEVIATabPage
                 With GridTab2
                     .Name = "Axial_Points_Table"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Axial Points", "", "", "", "", "", "")
@@ -380,7 +380,7 @@ SkipAxialPoints:
                 'Add a tab to the TAB_PipeOutput controlbar
                 With FORMOutput.TAB_PipeOutput
 
-                    Dim PipeConstraintTab As New AFTTabPage
+                    Dim PipeConstraintTab As New RENVEVIATabPage
                     With PipeConstraintTab
                         .Name = "Pipe_Constraints"
                         .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupOPTIMIZATION, "Pipe Design Requirements", "", "", "", "", "", "")
@@ -417,7 +417,7 @@ SkipAxialPoints:
         'Add a tab to the TAB_PipeOutput controlbar
         With FORMOutput.TAB_PipeOutput
 
-            Dim PipeDBSourceTab As New AFTTabPage
+            Dim PipeDBSourceTab As New RENVEVIATabPage
             With PipeDBSourceTab
 
                 .Name = "Pipe_Library_Sources"
@@ -763,7 +763,7 @@ SkipAxialPoints:
                 With FORMOutput.TAB_PipeOutput
 
                     'Add the composition tab after the same (for first scenario)
-                    Dim GridTab As New AFTTabPage
+                    Dim GridTab As New RENVEVIATabPage
                     With GridTab
                         .Name = "Composition"
                         .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Composition", "", "", "", "", "", "")

@@ -403,7 +403,7 @@ Partial Module SolveMod
             FORMOutput.LST_EventMessagesByTime.Tag = "1"
 
             With FORMOutput.TAB_GeneralOutput
-                Dim EventMgsByJct As New AFTTabPage
+                Dim EventMgsByJct As New RENVEVIATabPage
                 With EventMgsByJct
                     .Name = "Event_Messages_By_Jct"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Event Messages By Jct", "", "", "", "", "", "")
@@ -416,7 +416,7 @@ Partial Module SolveMod
                 FORMOutput.LST_EventMessagesByJct.Dock = DockStyle.Fill
                 .TabPages.Add(EventMgsByJct)
 
-                Dim EventMsgsByTime As New AFTTabPage
+                Dim EventMsgsByTime As New RENVEVIATabPage
                 With EventMsgsByTime
                     .Name = "Event_Messages_By_Time"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Event Messages By Time", "", "", "", "", "", "")

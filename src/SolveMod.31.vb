@@ -628,7 +628,7 @@ Partial Module SolveMod
                                             If IsJctAPressTypeBoundary(JctIndex) Then
                                                 'UpdateConcentrations
                                                 If (SystemData.DatabaseSource = 2 Or SystemData.DatabaseSource = 3) And SolutionData.ConcentrationBalance Then
-                                                    Chempak.RENVEVIASetConcentrations(NumberOfPureFluids, JctIndex, objtypesEnum.objtypeJct, SolutionData.ConcentrationBalance)
+                                                    Chempak.AFTSetConcentrations(NumberOfPureFluids, JctIndex, objtypesEnum.objtypeJct, SolutionData.ConcentrationBalance)
 
                                                 ElseIf SystemData.DatabaseSource = 6 And SolutionData.ConcentrationBalance Then
                                                     UpdateSTPConditions(JctIndex, objtypesEnum.objtypeJct)
@@ -730,7 +730,7 @@ Partial Module SolveMod
                                             If IsJctAPressTypeBoundary(JctIndex) Then
                                                 'UpdateConcentrations
                                                 If (SystemData.DatabaseSource = 2 Or SystemData.DatabaseSource = 3) And SolutionData.ConcentrationBalance Then
-                                                    Chempak.RENVEVIASetConcentrations(NumberOfPureFluids, JctIndex, objtypesEnum.objtypeJct, SolutionData.ConcentrationBalance)
+                                                    Chempak.AFTSetConcentrations(NumberOfPureFluids, JctIndex, objtypesEnum.objtypeJct, SolutionData.ConcentrationBalance)
 
                                                 ElseIf SystemData.DatabaseSource = 6 And SolutionData.ConcentrationBalance Then
                                                     UpdateSTPConditions(JctIndex, objtypesEnum.objtypeJct)

@@ -5,19 +5,6 @@ Option Explicit On
 
 Partial Module SolveMod
 
-    Friend P_Exit() As Single
-    ''' <summary>
-    ''' Short caps the equation count at 32767.
-    ''' </summary>
-    Private NEQNS As Short
-    ''' <summary>
-    ''' Maps equation number 1..NEQNS to junction index. JacobianOffDiag takes columns from
-    ''' JctEqnNumber, so both mappings must agree for row k and column k to mean the same junction.
-    ''' </summary>
-    Private JctNumOfEqn() As Integer
-    Friend NumSolverLegObjs As Integer
-    Friend SolverLegObj() As SolverLegObject
-
     '==================================================================================================
     ' JacobianDiag - creates the diagonal terms in the jacobian matrix (derivative of junction i with
     '                respect to pressure at junction i)(diagonal matrix)

@@ -102,15 +102,15 @@ Partial Module SolveMod
                 ' not models. They switch a flag on for every later entry until BatchRunWrapup
                 ' resets it, so they must come before the files they should affect. With Option
                 ' Strict Off, assigning 1 to these Boolean flags sets them True.
-                If ToUpperRENVEVIA(ProjectName).Trim() = "EXPORT" Then
+                If ToUpperAFT(ProjectName).Trim() = "EXPORT" Then
                     BatchFlagExportOutput = 1
-                ElseIf ToUpperRENVEVIA(ProjectName).Trim() = "CONVERT" Then
+                ElseIf ToUpperAFT(ProjectName).Trim() = "CONVERT" Then
                     BatchFlagConvertFiles = 1
-                ElseIf ToUpperRENVEVIA(ProjectName).Trim() = "CHECKPOINTCREATE" Then
+                ElseIf ToUpperAFT(ProjectName).Trim() = "CHECKPOINTCREATE" Then
                     BatchFlagDebugCreateCheckpointFiles = 1
-                ElseIf ToUpperRENVEVIA(ProjectName).Trim() = "CHECKPOINTRUN" Then
+                ElseIf ToUpperAFT(ProjectName).Trim() = "CHECKPOINTRUN" Then
                     BatchFlagDebugRunFromCheckpointFiles = 1
-                ElseIf ToUpperRENVEVIA(ProjectName).Trim().Split(",").Contains("TEST_EXPORT_ACTIVE") Then
+                ElseIf ToUpperAFT(ProjectName).Trim().Split(",").Contains("TEST_EXPORT_ACTIVE") Then
                     BatchFlagExportOutput = True
                     BatchFlagJSONExport = True
                     BatchJSONObject.Application = My.Application.Info.ProductName
@@ -543,7 +543,7 @@ Partial Module SolveMod
 
                     If BatchRunTypeSelected = BatchRunTypeEnum.AutomaticVariation Then
                         FormGlobalMesssage = New Cancel_Form
-                        FormGlobalMesssage.ShowGenericMessage(GlobalDeclarations.RenveviaAppName, "Writing output report file. Please wait.", False)
+                        FormGlobalMesssage.ShowGenericMessage(GlobalDeclarations.AFTAppName, "Writing output report file. Please wait.", False)
                         FormGlobalMesssage.Show()
                         ' DoEvents lets the message form paint before the output writes block the
                         ' UI thread.

@@ -1102,7 +1102,7 @@ EndRun:
         ' CANCEL_SOLVER does not.
         If SolverError = SolverErrorEnum.CANCEL_SOLVER_KEEP_OUTPUT Then
             ViewResults(False, True, True, 0)
-            Call RENVEVIAPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, False)
+            Call AFTPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, False)
         End If
 
         Exit Sub

@@ -44,7 +44,7 @@ Partial Module SolveMod
                             I.Text = "Inconsistent Input"
                             I.LBL_Header.Text = "Inconsistencies exist between steady-state and initial transient input:"
                         End If
-                        If ErrorCount > 1 Then I.LST_Info.AFTListAdd(" ")
+                        If ErrorCount > 1 Then I.LST_Info.RENVEVIAListAdd(" ")
                         AddStringArrayToListBox(I.LST_Info, "Junction " & .NumberAndName & " - " & DescriptionSigns & vbCrLf)
                     End If
                 End If
@@ -65,7 +65,6 @@ Partial Module SolveMod
     End Sub
 
     'Purpose:  To calculate the resistance of each "Leg" (pipe between junctions with resistance of a constrictor)
-    Friend Const AutoDetectMultiplier As Double = 100
     Private Sub RUpdate(Optional ByRef UseArchivedPipeResistance As Boolean = False, Optional ByRef ResistanceChange As Double = 0.0)
         Dim LeftJct As Integer
         Dim RightJct As Integer

@@ -296,7 +296,7 @@ Partial Module SolveMod
                     ErrorMessage = "Error occurred during Filling/Draining Gas Vent initialization."
                 Case SolverErrorEnum.FILLING_DRAINING_TWOPHASECONDITION
                     ErrorMessage = "Junction experienced simultaneous gas and liquid inflow. " &
-                        "This configuration is not supported by " & RENVEVIAAppName & "."
+                        "This configuration is not supported by " & AFTAppName & "."
                 Case SolverErrorEnum.CONTINUOUS_ERROR
                     ErrorMessage = "Error running the continuous sizing problem."
                 Case SolverErrorEnum.CONTINUOUS_ERROR_WK

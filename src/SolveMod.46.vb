@@ -49,7 +49,7 @@ Partial Module SolveMod
                 ' Source 2 resets concentrations and source 6 updates STP conditions. Any other
                 ' source leaves concentrations unchanged.
                 If (ComponentData.SystemData.DatabaseSource = 2 Or ComponentData.SystemData.DatabaseSource = 2) Then
-                    RENVEVIASetConcentrations(NumberOfPureFluids, JctNum, ComponentData.objtypesEnum.objtypeJct, True)
+                    AFTSetConcentrations(NumberOfPureFluids, JctNum, ComponentData.objtypesEnum.objtypeJct, True)
                 ElseIf (ComponentData.SystemData.DatabaseSource = 6) Then
                     UpdateSTPConditions(JctNum, ComponentData.objtypesEnum.objtypeJct)
                 End If

@@ -426,7 +426,7 @@ Partial Module SolveMod
 		' Each call with SetupTables True adds another tab page.
 		If SetupTables Then
 			With FORMOutput.TAB_PipeOutput
-				Dim TempTabPage As New AFTTabPage()
+				Dim TempTabPage As New RENVEVIATabPage()
 				With TempTabPage
 					.Name = "Pipe_Heat_Transfer_Table"
 					.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Heat Transfer", "", "", "", "", "", "")

@@ -73,10 +73,10 @@ Partial Module SolveMod
 
         ' Each call with SetupOutput True adds another tab page.
         If SetupOutput Then
-            Dim PlotTab As AFTTab
+            Dim PlotTab As RENVEVIATab
             PlotTab = FORMOutput.TAB_GeneralOutput
             With PlotTab
-                Dim newPage As New AFTTabPage
+                Dim newPage As New RENVEVIATabPage
                 With newPage
                     .Name = "Solution_Balance_Summary"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSPECIAL_VALVE_INFO, "Solution Balance Summary", "", "", "", "", "", "")

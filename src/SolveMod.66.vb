@@ -439,11 +439,11 @@ ErrorHandler:
                 FORMOutput.TAB_Warnings.Image = My.Resources.renvevia16_warning_blueCircle
             Case 4
                 ' Only this icon is rescaled to 16 x 16, and a new Bitmap is made on each call.
-                Dim pic = My.Resources.renvevia16_warning_blueTriangle
+                Dim pic = My.Resources.aft16_warning_blueTriangle
                 Dim resized = New Bitmap(pic, New Size(16, 16))
                 FORMOutput.TAB_Warnings.Image = resized
             Case 2
-                FORMOutput.TAB_Warnings.Image = My.Resources.renvevia16_warning_redTriangle
+                FORMOutput.TAB_Warnings.Image = My.Resources.aft16_warning_redTriangle
             Case Else
                 FORMOutput.TAB_Warnings.Image = Nothing
         End Select

@@ -96,8 +96,8 @@ Partial Module SolveMod
 			
 			If SetupOutput Then
 				With FORMOutput.TAB_GeneralOutput
-					Dim xtraTabPage As New AFTtabpage
-					Dim xtraTabPageSummary As AFTtabpage
+					Dim xtraTabPage As New RENVEVIATabPage
+					Dim xtraTabPageSummary As RENVEVIATabPage
 					xtraTabPageSummary = xtraTabPage
 					xtraTabPageSummary.Name = "Tank_Summary"
 					xtraTabPageSummary.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupTANK_INFO, "Tank Summary", "", "", "", "", "", "")

@@ -167,7 +167,7 @@ Partial Module SolveMod
             If SetupOutput Then
                 'Add to output form
                 With FORMOutput.TAB_GeneralOutput
-                    Dim NewPage As New AFTTabPage
+                    Dim NewPage As New RENVEVIATabPage
                     With NewPage
                         .Name = "Compressor_Fan_Summary"
                         .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Compressor/Fan Summary")

@@ -46,12 +46,12 @@ Partial Module SolveMod
         Dim index As Integer
         Dim Units() As String = Nothing
         Dim FluidIndexStr() As String
-        Dim AllJctTab As AFTTabPage
-        Dim LossTab As AFTTabPage
+        Dim AllJctTab As RENVEVIATabPage
+        Dim LossTab As RENVEVIATabPage
         Dim TabName As String
-        Dim JctCompTab As AFTTabPage
-        Dim JctConstraintsTab As AFTTabPage
-        Dim JctDBSourceTab As AFTTabPage
+        Dim JctCompTab As RENVEVIATabPage
+        Dim JctConstraintsTab As RENVEVIATabPage
+        Dim JctDBSourceTab As RENVEVIATabPage
         Dim DoGridColoring As Boolean
         Dim NumFluidsShownInComposition As Integer
         Dim TabRowIndicies() As Integer
@@ -175,7 +175,7 @@ Partial Module SolveMod
                 'Add a new tab for each shown type
                 '----------------------------------
                 '*******Add All Junction Tab
-                AllJctTab = New AFTTabPage
+                AllJctTab = New RENVEVIATabPage
                 With AllJctTab
                     .Name = "All_Junction_Table"
                     .Text = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "All Junctions")
@@ -195,7 +195,7 @@ Partial Module SolveMod
                 .TabPages.Add(AllJctTab)
 
                 '*******Add Multiple Loss Node Tab
-                LossTab = New AFTTabPage
+                LossTab = New RENVEVIATabPage
                 With LossTab
                     .Name = "Multiple_Loss_Table"
                     .Text = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Multiple Losses")
@@ -208,7 +208,7 @@ Partial Module SolveMod
 
                 'Composition Tab
                 If NumberOfPureFluids > 1 Then
-                    JctCompTab = New AFTTabPage
+                    JctCompTab = New RENVEVIATabPage
                     With JctCompTab
                         .Name = "Composition"
                         .Text = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Composition")
@@ -225,7 +225,7 @@ Partial Module SolveMod
                     'Comp/fan constraints output
                     If PumpConstraints.NumConstraintSets > 0 Then
 
-                        JctConstraintsTab = New AFTTabPage
+                        JctConstraintsTab = New RENVEVIATabPage
                         With JctConstraintsTab
                             .Name = "Comp_Constraints"
                             .Text = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Comp./Fan Design Requirements")
@@ -239,7 +239,7 @@ Partial Module SolveMod
                     'CV constraints output
                     If CVConstraints.NumConstraintSets > 0 Then
 
-                        JctConstraintsTab = New AFTTabPage
+                        JctConstraintsTab = New RENVEVIATabPage
                         With JctConstraintsTab
                             .Name = "CV_Constraints"
                             .Text = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "CV Design Requirements")
@@ -253,7 +253,7 @@ Partial Module SolveMod
                     'junction constraints output
                     If JctConstraints.NumConstraintSets > 0 Then
 
-                        JctConstraintsTab = New AFTTabPage
+                        JctConstraintsTab = New RENVEVIATabPage
                         With JctConstraintsTab
                             .Name = "Jct_Constraints"
                             .Text = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Jct Design Requirements")
@@ -268,7 +268,7 @@ Partial Module SolveMod
 
                 '*******Add Library Sources
                 '-------------------------------------------
-                JctDBSourceTab = New AFTTabPage
+                JctDBSourceTab = New RENVEVIATabPage
                 With JctDBSourceTab
                     .Name = "Junction_Library_Sources"
                     .Text = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Library Sources")
@@ -286,7 +286,7 @@ Partial Module SolveMod
                     If IsJctTypeValidForApp(TabIndexArray(Row)) Then
                         'Create tab if at least one is shown
                         '--------------------------------------------------
-                        Dim JctTypeTab As New AFTTabPage
+                        Dim JctTypeTab As New RENVEVIATabPage
                         ' A type gets a tab only if at least one of its junctions is shown.
                         If IsAtleastOneShown(TabIndexArray(Row), 3) Then
                             TabName = TabArray(Row) & "_Table" 'Add _Table to avoid Hungarian keywords

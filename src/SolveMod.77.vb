@@ -53,7 +53,7 @@ Partial Module SolveMod
             ' Concentrations are refreshed before any loss is computed, since the spray and relief
             ' branches read junction density.
             If UpdateSTP Then
-                Call RENVEVIASetConcentrations(NumberOfPureFluids, JI, objtypesEnum.objtypeJct, True)
+                Call AFTSetConcentrations(NumberOfPureFluids, JI, objtypesEnum.objtypeJct, True)
             End If
 
             Dim JctArea As Single

@@ -10,8 +10,6 @@ Partial Module SolveMod
 
 #Region "Declarations"
 
-    Friend Const AutoDetectMultiplier As Double = 100
-
 #End Region
 
 #Region "Transient"

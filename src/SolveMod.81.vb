@@ -199,7 +199,7 @@ Partial Module SolveMod
 
         Err.Clear()
         With FORMOutput.TAB_GeneralOutput
-            Dim SummaryPage As New AFTTabPage
+            Dim SummaryPage As New RENVEVIATabPage
             With SummaryPage
                 .Name = "Compressor_Fan_Transient"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Compressor/Fan Transient", "", "", "", "", "", "")

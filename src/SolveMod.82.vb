@@ -136,7 +136,7 @@ Partial Module SolveMod
 		'Set the tabs
 		Err.Clear()
 		With GlobalDeclarations.FORMOutput.TAB_GeneralOutput
-			Dim NewTab As New AFTTabPage
+			Dim NewTab As New RENVEVIATabPage
 			With NewTab
 				.Name = "Heat_Exchanger_Transient"
 				.Text = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupHEX_INFO, "Heat Exchanger Transient", "", "", "", "", "", "")

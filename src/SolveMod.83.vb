@@ -171,7 +171,7 @@ Partial Module SolveMod
         Err.Clear()
 
         'Set up new tab in output form
-        Dim TabToAdd As New AFTTabPage With {
+        Dim TabToAdd As New RENVEVIATabPage With {
             .Name = "Tank_Transient",
             .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupTANK_INFO, "Tank Transient", "", "", "", "", "", ""),
             .Tag = FORMOutput.GridTagSummary(8)

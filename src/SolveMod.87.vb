@@ -17,8 +17,6 @@ Partial Module SolveMod
 #Region "Constants"
 
 
-    Friend Const AutoDetectMultiplier As Double = 100.0#  'Multiplier used during autodetect pressure variable calculation
-
 #End Region
 
 #Region "Module Level Variables"
@@ -105,10 +103,10 @@ Partial Module SolveMod
 
         If setupoutput Then
             'Set up bar properties
-            Dim stab As AFTTab = FORMOutput.TAB_GeneralOutput
+            Dim stab As RENVEVIATab = FORMOutput.TAB_GeneralOutput
             ' The tab strip is hidden while the new page is added.
             stab.Visible = False
-            Dim tabpage As AFTTabPage = New AFTTabPage
+            Dim tabpage As RENVEVIATabPage = New RENVEVIATabPage
             With tabpage
                 .Name = "GSC_Variables"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "GSC Variables", "", "", "", "", "", "")

@@ -109,7 +109,7 @@ Partial Module SolveMod
         If SetupOutput Then
             With FORMOutput.TAB_GeneralOutput
                 .Visible = False
-                Dim page As New AFTTabPage
+                Dim page As New RENVEVIATabPage
                 With page
                     .Name = "GSC_Goals"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "GSC Goals")

@@ -8,12 +8,6 @@ Imports System.Text
 
 Partial Module SolveMod
 
-    ''' <summary>
-    ''' Also the Reynolds number boundary shared by CheckPipeReNumber and CheckLamNonNewtMessages.
-    ''' Below it a pipe gets the low warning; at or above it, the laminar check applies.
-    ''' </summary>
-    Friend Const AutoDetectMultiplier As Double = 100.0#
-
 	''' <summary>
 	''' Walks from StartJctIndex along MarchDirection (1 or 2) through pipes in GroupIndex.
 	''' SourceJctIndex becomes -2 when the start junction is closed. Otherwise it is the last group
@@ -542,7 +536,7 @@ Continue2:
             ' Removing every tab leaves the new tab as the only one, and Controls.Add moves the
             ' warnings tree onto it.
             .TabPages.Clear()
-            Dim NewTab As New AFTTabPage
+            Dim NewTab As New RENVEVIATabPage
             With NewTab
                 .Name = "Warnings"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Warnings", "", "", "", "", "", "")

@@ -9,6 +9,10 @@ Partial Module SolveMod
    Private Const NEITHER As Integer = 4
    Friend LocalIterationMode As Integer
    Friend AutoDetectLocal As Integer
+   ''' <summary>
+   ''' Also the Reynolds number boundary shared by CheckPipeReNumber and CheckLamNonNewtMessages.
+   ''' Below it a pipe gets the low warning; at or above it, the laminar check applies.
+   ''' </summary>
    Friend Const AutoDetectMultiplier As Double = 100.0
    Friend Const AutoDetectCount As Integer = 20
    Friend Const ITER_STORE_CONTINUE As Integer = 2
@@ -75,6 +79,9 @@ Partial Module SolveMod
    Friend PipeTagArray() As Integer
    Friend JctTagArray() As Integer
    Private maxIter As Integer
+   ''' <summary>
+   ''' Short caps the equation count at 32767.
+   ''' </summary>
    Private NEQNS As Short
    'The below deals with the diameter of the pipe at the junctions between the pipes
    ' When the pipes are the same diameters then JctConstant will be dimensioned as
@@ -82,6 +89,10 @@ Partial Module SolveMod
    Private diameter() As Double
    Friend JctConstant(,) As Single 'for legs with diff diameters.. 1st dim
     'is jct index. 2D is the row
+   ''' <summary>
+   ''' Maps equation number 1..NEQNS to junction index. JacobianOffDiag takes columns from
+   ''' JctEqnNumber, so both mappings must agree for row k and column k to mean the same junction.
+   ''' </summary>
    Private JctNumOfEqn() As Integer
    Friend KLJ_UpJctFlowPositive() As Single
    Friend KLJ_UpJctFlowNegative() As Single

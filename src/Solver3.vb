@@ -1412,7 +1412,7 @@ Module Solver3
                             ' Steady runs test the stagnation pressure against the static
                             ' temperature from GetPandTStatic.
                             PValue = PipeObj(PipeIndex).OutputPressureStag(ColumnIndex)
-                            returnedValue = Chempak.RENVEVIAGetChempakPropertyPT(2, PValue, TValue, 0, ErrFlag, 0, True, 1)
+                            returnedValue = Chempak.AFTGetChempakPropertyPT(2, PValue, TValue, 0, ErrFlag, 0, True, 1)
 
                         Case analysisTypeEnum.analysisTypeTransientXTS
                             'CHECK THE MAXIMUM AND MINIMUM PRESSURES OVER THE TRANSIENT
@@ -1437,14 +1437,14 @@ Module Solver3
                             PValue = MaxNum
                             ' Special output flags are not passed to Chempak.
                             If PValue > GetSpecialOutputFlags(0, True) Then
-                                returnedValue = Chempak.RENVEVIAGetChempakPropertyPT(2, PValue, TValue, 0, ErrFlag, 0, True, 1)
+                                returnedValue = Chempak.AFTGetChempakPropertyPT(2, PValue, TValue, 0, ErrFlag, 0, True, 1)
                             End If
                             LocalText = MaxText
                             If ErrFlag = 0 Then
                                 'TEST MIN VALUE IF THE MAX VALUE IS ERROR FREE
                                 PValue = MinNum
                                 If PValue > GetSpecialOutputFlags(0, True) Then
-                                    returnedValue = Chempak.RENVEVIAGetChempakPropertyPT(2, PValue, TValue, 0, ErrFlag, 0, True, 1)
+                                    returnedValue = Chempak.AFTGetChempakPropertyPT(2, PValue, TValue, 0, ErrFlag, 0, True, 1)
                                 End If
                                 LocalText = MinText
                             End If
@@ -1948,7 +1948,7 @@ Module Solver3
         ' The mass balance note is added once, however many junctions were flagged.
         If VaryingDensityFlag Then
             Dim MsgParams As New List(Of String)
-            MsgParams.Add(RENVEVIAAppName)
+            MsgParams.Add(AFTAppName)
             MessageManager.addMessage(MessageMgr.messageTypeEnum.AppPerformsMassBalance, MsgParams, -1, False)
         End If
 

@@ -270,7 +270,7 @@ Partial Class SortOutput_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(374, 74)
         Me.BTN_Help.Name = "BTN_Help"
@@ -286,7 +286,7 @@ Partial Class SortOutput_Form
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Close.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(374, 42)
         Me.BTN_Close.Name = "BTN_Close"

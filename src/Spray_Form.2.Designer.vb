@@ -2,15 +2,15 @@ Partial Class Spray_Form
     Inherits System.Windows.Forms.Form
 
     Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
-    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_SecondEvent As CodeBase.AFTTabPage
-    Public WithEvents TAB_Event As AFTTab
+    Public WithEvents TAB_Event_SecondEvent As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_Event As RENVEVIATab
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
@@ -18,18 +18,18 @@ Partial Class Spray_Form
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_FirstTransient As CodeBase.AFTTabPage
+    Public WithEvents TAB_TransientData_FirstTransient As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_SecondTransient As CodeBase.AFTTabPage
-    Public WithEvents TAB_TransientData As AFTTab
+    Public WithEvents TAB_TransientData_SecondTransient As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_TransientData As RENVEVIATab
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As CodeBase.AFTTabPage
+    Public WithEvents TAB_Transient As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As CodeBase.AFTComboBox
+    Public WithEvents CMB_IconSize As CodeBase.RENVEVIAComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox

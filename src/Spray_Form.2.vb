@@ -11,7 +11,7 @@ Partial Class Spray_Form
     Public WithEvents BTN_DAAll As Button
     Public WithEvents BTN_DANone As Button
     Public WithEvents BTN_DAManager As Button
-    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     ''' <summary>
     ''' Public so the Alt2 special-condition slot can hand out this control.
     ''' </summary>
@@ -54,13 +54,13 @@ Partial Class Spray_Form
             JumpToJctIndex = value
         End Set
     End Property
-    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -135,7 +135,7 @@ Partial Class Spray_Form
             Return CMB_ElevationUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -178,7 +178,7 @@ Partial Class Spray_Form
             Return LBL_InitialTemperature
         End Get
     End Property
-    Public ReadOnly Property cTab_Specs() As AFTTabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
         Get
             ' The specs slot of the shared interface hands out TAB_Notes on this form. Shared code
             ' that shows or selects the specs tab acts on the notes tab page.
@@ -281,12 +281,12 @@ Partial Class Spray_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_BaseAreaType
         Get
             ' This and the three base-area properties below each return a new control on every
             ' read. Items, text or unit choices set through them are never kept between calls or
             ' shown on the form.
-            Return New AFTComboBox
+            Return New RENVEVIAComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_UserBaseArea() As System.Windows.Forms.TextBox Implements Junction_Mod.iCommonJunctionForm.cTXT_UserBaseArea
@@ -368,7 +368,7 @@ Partial Class Spray_Form
     ''' <summary>
     ''' Hands out the form's graph so shared curve routines can draw the loss curve on it.
     ''' </summary>
-    Public ReadOnly Property cGRA_Curve() As AFTGraph Implements Junction_Mod.iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve() As RENVEVIAGraph Implements Junction_Mod.iSpecWinCurveData.cGRA_Curve
         Get
             Return GRA_Curve
         End Get
@@ -395,11 +395,11 @@ Partial Class Spray_Form
             Return GRD_Constants
         End Get
     End Property
-    Public ReadOnly Property cCMB_TransientModel() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_TransientModel
+    Public ReadOnly Property cCMB_TransientModel() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_TransientModel
         Get
             ' Each read returns a new, empty AFTComboBox. Items added or an index selected through
             ' it are lost, and a read always starts with no selection.
-            Return New AFTComboBox
+            Return New RENVEVIAComboBox
         End Get
     End Property
     Public ReadOnly Property cOPT_ApplyTransient_None() As System.Windows.Forms.RadioButton Implements Junction_Mod.iCommonJunctionTransientform.cOPT_ApplyTransient_None
@@ -446,7 +446,7 @@ Partial Class Spray_Form
     ''' First-event controls follow. Each returns a real control on this form, so shared transient
     ''' code can fill and read it directly.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_FirstEvent() As AFTTabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -482,12 +482,12 @@ Partial Class Spray_Form
             Return LBL_EventSecondObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
+    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
         Get
             Return CMB_EventParameter_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
+    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
         Get
             Return CMB_EventOperator_FirstEvent
         End Get
@@ -502,22 +502,22 @@ Partial Class Spray_Form
             Return CMB_EventValueUnits_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
         Get
             Return CMB_EventFirstObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
         Get
             Return CMB_EventFirstLocation_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
         Get
             Return CMB_EventSecondObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
         Get
             Return CMB_EventSecondLocation_FirstEvent
         End Get
@@ -527,7 +527,7 @@ Partial Class Spray_Form
     ''' Second-event controls mirror the first-event set one for one. The shared transient routines
     ''' rely on the names matching.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_SecondEvent() As AFTTabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -562,12 +562,12 @@ Partial Class Spray_Form
             Return LBL_EventSecondObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
+    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
         Get
             Return CMB_EventParameter_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As AFTComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
+    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
         Get
             Return CMB_EventOperator_SecondEvent
         End Get

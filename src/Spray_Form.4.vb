@@ -359,10 +359,10 @@ Partial Friend Class Spray_Form
 			If String.IsNullOrEmpty(cmbText) Then Exit Sub
 
 			If cmbText = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-				OtherIndex = CMB_SameAs.AFTListSelectedValue()
+				OtherIndex = CMB_SameAs.RENVEVIAListSelectedValue()
 				CopyOtherJct(OtherIndex, 0, True)
 			Else
-				OtherIndex = CMB_SameAs.AFTListSelectedValue()
+				OtherIndex = CMB_SameAs.RENVEVIAListSelectedValue()
 				OtherTag = JctObj(OtherIndex).Number
 				' Copying a junction onto itself is ignored.
 				If OtherIndex = CurrentJctIndex Then Exit Sub

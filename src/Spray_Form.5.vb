@@ -440,7 +440,7 @@ EventExitSub:
                             LoadEventsinCombo(CMB_EventParameter_FirstEvent)
                             'first event
                             If .EventParameter(I) >= 0 Then
-                                Index = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(I))
+                                Index = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(I))
                                 If Index >= 0 Then
                                     CMB_EventParameter_FirstEvent.SelectedIndex = Index
                                 End If
@@ -451,7 +451,7 @@ EventExitSub:
                                 End If
                                 ' Index is reused from here on for the operator list, so it no
                                 ' longer refers to the parameter combo.
-                                Index = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(I))
+                                Index = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(I))
                                 Select Case .EventParameter(I)
                                     Case 8, 10, 9
                                         If Index >= 0 Then CMB_EventOperator_FirstEvent.SelectedIndex = Index
@@ -474,13 +474,13 @@ EventExitSub:
                                 End If
                                 ' Each location and object combo keeps its current selection when
                                 ' the stored value is not in its list.
-                                Index = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(I))
+                                Index = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(I))
                                 If Index >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = Index
-                                Index = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(I))
+                                Index = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(I))
                                 If Index >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = Index
-                                Index = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(I))
+                                Index = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(I))
                                 If Index >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = Index
-                                Index = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(I))
+                                Index = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(I))
                                 If Index >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = Index
                             End If
                         End If
@@ -489,7 +489,7 @@ EventExitSub:
                             LoadEventsinCombo(CMB_EventParameter_SecondEvent)
                             'second event
                             If .EventParameter(I) >= 0 Then
-                                Index = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(I))
+                                Index = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(I))
                                 If Index >= 0 Then
                                     CMB_EventParameter_SecondEvent.SelectedIndex = Index
                                 End If
@@ -498,7 +498,7 @@ EventExitSub:
                                     CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID =
                                          "M" & Format(.EventOperator(I), "000")
                                 End If
-                                Index = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(I))
+                                Index = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(I))
                                 Select Case .EventParameter(I)
                                     Case 8, 10, 9
                                         If Index >= 0 Then
@@ -518,13 +518,13 @@ EventExitSub:
                                 If Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(I), False, False, False) Then
                                     TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(I))
                                 End If
-                                Index = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(I))
+                                Index = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(I))
                                 If Index >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = Index
-                                Index = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(I))
+                                Index = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(I))
                                 If Index >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = Index
-                                Index = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(I))
+                                Index = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(I))
                                 If Index >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = Index
-                                Index = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(I))
+                                Index = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(I))
                                 If Index >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = Index
                             End If
                         End If
@@ -543,9 +543,9 @@ EventExitSub:
                 Next entry
                 ' The select buttons are enabled only when the list has entries. When automated
                 ' sizing is off, they are not touched here.
-                Me.BTN_SelectConstraint_All.Enabled = (Me.LST_Constraints.AFTList.Count > 0)
-                Me.BTN_SelectConstraint_None.Enabled = (Me.LST_Constraints.AFTList.Count > 0)
-                Me.BTN_SelectConstraint_Invert.Enabled = (Me.LST_Constraints.AFTList.Count > 0)
+                Me.BTN_SelectConstraint_All.Enabled = (Me.LST_Constraints.RENVEVIAList.Count > 0)
+                Me.BTN_SelectConstraint_None.Enabled = (Me.LST_Constraints.RENVEVIAList.Count > 0)
+                Me.BTN_SelectConstraint_Invert.Enabled = (Me.LST_Constraints.RENVEVIAList.Count > 0)
             End If
 
             ClearOptions(FRM_Sizing)

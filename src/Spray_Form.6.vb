@@ -46,8 +46,8 @@ Partial Friend Class Spray_Form
                 ' These headers must match the Y units that TransferTransientData writes: area
                 ' units when absolute, "Percent" when relative.
                 If Me.OPT_AbsoluteTransient_Absolute.Checked Then
-                    .set_TextMatrix(0, 2, "Subsonic CdA" & vbCrLf & "(" & Me.CMB_FlowAreaUnits.AFTListSelectedNameDisplayText & ")")
-                    .set_TextMatrix(0, 3, "Sonic CdA" & vbCrLf & "(" & Me.CMB_FlowAreaUnits.AFTListSelectedNameDisplayText & ")")
+                    .set_TextMatrix(0, 2, "Subsonic CdA" & vbCrLf & "(" & Me.CMB_FlowAreaUnits.RENVEVIAListSelectedNameDisplayText & ")")
+                    .set_TextMatrix(0, 3, "Sonic CdA" & vbCrLf & "(" & Me.CMB_FlowAreaUnits.RENVEVIAListSelectedNameDisplayText & ")")
                 Else
                     .set_TextMatrix(0, 2, "% Subsonic CdA" & vbCrLf & " of Steady State")
                     .set_TextMatrix(0, 3, "% Sonic CdA" & vbCrLf & " of Steady State")
@@ -140,7 +140,7 @@ Partial Friend Class Spray_Form
         ' A positive index means a scenario parent exists. The choice is listed first but left
         ' unselected so nothing is applied by default.
         If j > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", j)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", j)
             CMB_SameAs.SelectedIndex = -1
         End If
 
@@ -185,7 +185,7 @@ Partial Friend Class Spray_Form
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
             ' The list is for display only, so any selection is cleared at once.
-            If .AFTList.Count > 0 Then .SelectedIndex = -1
+            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
 
@@ -467,7 +467,7 @@ Partial Friend Class Spray_Form
                         ' The first event is recorded only for event-started modes (AbsoluteTime 1
                         ' to 3). Time-started transients ignore the event controls.
                         If .AbsoluteTime >= 1 Then
-                            .EventParameter(i) = Me.CMB_EventParameter_FirstEvent.AFTListSelectedValue
+                            .EventParameter(i) = Me.CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
                             ' Parameter 31 takes its operator from the multi-condition control
                             ' stored in the tab's Tag, with the first character of its ID dropped.
                             ' Units are fixed to "sec" and the locations to 0, 0, -1, -1.
@@ -479,7 +479,7 @@ Partial Friend Class Spray_Form
                                 .EventSecondLocation(i) = -1
                                 .EventSecondObject(i) = -1
                             Else
-                                .EventOperator(i) = Me.CMB_EventOperator_FirstEvent.AFTListSelectedValue
+                                .EventOperator(i) = Me.CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
                                 If Not String.IsNullOrEmpty(Me.TXT_EventValue_FirstEvent.Text) Then
                                     .EventValue(i) = CommonNumbers.CSingle(Me.TXT_EventValue_FirstEvent.Text, False, False)
                                     .EventValueUnits(i) = Me.CMB_EventValueUnits_FirstEvent.Text.Trim
@@ -489,10 +489,10 @@ Partial Friend Class Spray_Form
                                 End If
                                 ' A location or object is written only when its combo has a
                                 ' selection. Otherwise the value already on the object is kept.
-                                If Me.CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(i) = Me.CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
-                                If Me.CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(i) = Me.CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
-                                If Me.CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(i) = Me.CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
-                                If Me.CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(i) = Me.CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
+                                If Me.CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(i) = Me.CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
+                                If Me.CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(i) = Me.CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
+                                If Me.CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(i) = Me.CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
+                                If Me.CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(i) = Me.CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
                             End If
                         End If
 
@@ -500,7 +500,7 @@ Partial Friend Class Spray_Form
                         ' The second event is recorded only for the dual modes (AbsoluteTime 2 or
                         ' 3).
                         If (i = 0 And .AbsoluteTime >= 1) Or (i = 1 And .AbsoluteTime >= 2) Then
-                            .EventParameter(i) = Me.CMB_EventParameter_SecondEvent.AFTListSelectedValue
+                            .EventParameter(i) = Me.CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
                             If .EventParameter(i) = 31 Then
                                 .EventOperator(i) = CommonNumbers.CInteger(CType(Me.FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1), False)
                                 .EventValueUnits(i) = "sec"
@@ -509,7 +509,7 @@ Partial Friend Class Spray_Form
                                 .EventSecondLocation(i) = -1
                                 .EventSecondObject(i) = -1
                             Else
-                                .EventOperator(i) = Me.CMB_EventOperator_SecondEvent.AFTListSelectedValue
+                                .EventOperator(i) = Me.CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
                                 If Not String.IsNullOrEmpty(Me.TXT_EventValue_SecondEvent.Text) Then
                                     .EventValue(i) = CommonNumbers.CSingle(Me.TXT_EventValue_SecondEvent.Text, False, False)
                                     .EventValueUnits(i) = Me.CMB_EventValueUnits_SecondEvent.Text.Trim
@@ -517,10 +517,10 @@ Partial Friend Class Spray_Form
                                     .EventValue(i) = 0
                                     .EventValueUnits(i) = "None"
                                 End If
-                                If Me.CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(i) = Me.CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
-                                If Me.CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(i) = Me.CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
-                                If Me.CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(i) = Me.CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
-                                If Me.CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(i) = Me.CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
+                                If Me.CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(i) = Me.CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
+                                If Me.CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(i) = Me.CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
+                                If Me.CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(i) = Me.CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
+                                If Me.CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(i) = Me.CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
                             End If
 
                         End If

@@ -310,11 +310,11 @@ Partial Friend Class Spray_Form
 		FRM_FillingDrainingVentProperties.Visible = False
 
         'Set Tab Button Images
-        TAB_Event_FirstEvent.Image = My.Resources.renvevia16_Flag_Blue
-        TAB_Event_SecondEvent.Image = My.Resources.renvevia16_Flag_Green
+        TAB_Event_FirstEvent.Image = My.Resources.aft16_Flag_Blue
+        TAB_Event_SecondEvent.Image = My.Resources.aft16_Flag_Green
 
-        TAB_TransientData_FirstTransient.Image = My.Resources.renvevia16_Flag_Blue
-        TAB_TransientData_SecondTransient.Image = My.Resources.renvevia16_Flag_Green
+        TAB_TransientData_FirstTransient.Image = My.Resources.aft16_Flag_Blue
+        TAB_TransientData_SecondTransient.Image = My.Resources.aft16_Flag_Green
 		
         ' The transient tab is shown only when XTS is enabled.
         If XTSEnabled = False Then

@@ -479,7 +479,7 @@ Partial Friend Class Spray_Form
             Exit Sub
         End If
 
-        SetID = CType(LST_DesignAlerts.Items.Item(e.Index), RENVEVIAListItem).Value
+        SetID = CType(LST_DesignAlerts.Items.Item(e.Index), AFTListItem).Value
 
         BlnSel = CBool(e.NewValue)
         DAIndex = DesignAlertMgr.GetDAIndexFromSetID(SetID)

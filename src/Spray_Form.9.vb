@@ -241,7 +241,7 @@ Partial Friend Class Spray_Form
                 ' - 16) / 2 = 2.5, which rounds to 2.
                 Dim RectY As Integer = e.Bounds.Top + (e.Bounds.Height - iconSize.Height) / 2
                 Dim rect As Rectangle = New Rectangle(RectX, RectY, iconSize.Width, iconSize.Height)
-                e.Graphics.DrawImage(My.Resources.RENVEVIA16_AnalysisSetup_Undefined, rect)
+                e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
 
             End If
         End If
@@ -292,7 +292,7 @@ Partial Friend Class Spray_Form
             If Not (sender.GetData(E.Row, 0) Is Nothing) AndAlso sender.GetData(E.Row, 0).ToString <> "" AndAlso Not Double.TryParse(cellValue, 0) Then
                 ' The cell is drawn first so the icon is painted on top of its content.
                 E.DrawCell()
-                E.Graphics.DrawImage(My.Resources.RENVEVIA16_AnalysisSetup_Undefined, rect)
+                E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
             Else
             End If
         Else

@@ -3,8 +3,8 @@ Partial Class Spray_Form
 
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
-    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
-    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
+    Public WithEvents TAB_Curve As RENVEVIATab
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_RestrictedAreaUnits As SelteVel
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
@@ -13,12 +13,12 @@ Partial Class Spray_Form
     Public WithEvents LBL_FlowArea As System.Windows.Forms.Label
     Public WithEvents LBL_SprinklerPer As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossModel As AFTTabPage
+    Public WithEvents TAB_LossModel As RENVEVIATabPage
     Public WithEvents CMB_ElevDeltaUnits As SelteVel
     Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_PipeLosses As AFTTabPage
+    Public WithEvents TAB_PipeLosses As RENVEVIATabPage
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
@@ -26,25 +26,25 @@ Partial Class Spray_Form
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
-    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As AFTTabPage
-    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
+    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
 End Class

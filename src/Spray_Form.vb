@@ -50,8 +50,8 @@ Partial Friend Class Spray_Form
     Friend WithEvents mImport As ToolStripMenuItem
     Friend WithEvents mCopy As ToolStripMenuItem
     Friend WithEvents mAddTime As ToolStripMenuItem
-    Friend WithEvents GRA_Curve As AFTGraph
-    Friend WithEvents TAB_DesignAlerts As AFTTabPage
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As ToolStripMenuItem

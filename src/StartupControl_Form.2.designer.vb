@@ -25,7 +25,7 @@ Partial Class StartupControl_Form
     Friend WithEvents OPT_DrawModeIsometric As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_DrawMode2D As System.Windows.Forms.RadioButton
     Public WithEvents FRM_InitialValues As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_AmbientPressureUnits As ArrowGlobal.SelteVel
+    Public WithEvents CMB_AmbientPressureUnits As SelteVel
     Public WithEvents TXT_AmbientPressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_AbmientPressure As System.Windows.Forms.Label
     Public WithEvents TXT_HWValue As System.Windows.Forms.TextBox
@@ -33,7 +33,7 @@ Partial Class StartupControl_Form
     Public WithEvents FRM_Configuration As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_Exhaustive As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_QuickEasy As System.Windows.Forms.RadioButton
-    Friend WithEvents FRM_EnableNFPA As ArrowGlobal.RENVEVIACheckedGroupBox
+    Friend WithEvents FRM_EnableNFPA As AFTCheckedGroupBox
     Friend WithEvents BTN_Modify As System.Windows.Forms.Button
     Public WithEvents BTN_RememberPreferences As System.Windows.Forms.Button
     Friend WithEvents LBL_SettingsAppConfig As System.Windows.Forms.Label
@@ -41,7 +41,7 @@ Partial Class StartupControl_Form
     Friend WithEvents PNL_SampleUnits As System.Windows.Forms.Panel
     Public WithEvents TVW_SampleUnits As System.Windows.Forms.TreeView
     Friend WithEvents BTN_CloseUnitTreeView As System.Windows.Forms.Button
-    Friend WithEvents CMB_PressureUnits As ArrowGlobal.SelteVel
+    Friend WithEvents CMB_PressureUnits As SelteVel
     Friend WithEvents TXT_Pressure As System.Windows.Forms.TextBox
     Friend WithEvents LBL_FluidPressure As System.Windows.Forms.Label
     Friend WithEvents NavBarGroupPipeMaterial As DevExpress.XtraNavBar.NavBarGroupControlContainer
@@ -50,9 +50,9 @@ Partial Class StartupControl_Form
     Friend WithEvents LBL_OutputLanguage As Label
     Friend WithEvents ToolTip1 As ToolTip
     Friend WithEvents LBL_ModelPrefSummary As DevExpress.XtraEditors.LabelControl
-    Friend WithEvents LST_DefaultMaterial As ArrowGlobal.RENVEVIAListBox
+    Friend WithEvents LST_DefaultMaterial As RENVEVIAListBox
     Friend WithEvents LBL_DefaultMaterial As Label
-    Friend WithEvents LST_Lanquage As ArrowGlobal.RENVEVIAListBox
+    Friend WithEvents LST_Lanquage As RENVEVIAListBox
     Friend WithEvents LBL_PipeMatNote As Label
     Friend WithEvents CHK_UnitCompressedAir As CheckBox
     Friend WithEvents pnlAlert As Panel

@@ -261,7 +261,7 @@ Partial Friend Class StartupControl_Form
 
         LBL_StudentVersion.Visible = False
 
-        PNL_Banner.BackgroundImage = My.Resources.RENVEVIA_Header_Arrow
+        PNL_Banner.BackgroundImage = My.Resources.AFT_Header_Arrow
 
 
         ' if we want to change the color of these buttons here is the code for this...
@@ -304,7 +304,7 @@ Partial Friend Class StartupControl_Form
         CHK_HeatTransfer.Visible = False
 
         'RENVEVIA Standard "Air" h20
-        OPT_Water.Text = "Use " & RENVEVIAAppName & " Standard ""Air"""
+        OPT_Water.Text = "Use " & AFTAppName & " Standard ""Air"""
 
         CHK_UnitsPetroleum.Visible = False
         CHK_UnitsCivil.Visible = False

@@ -105,7 +105,7 @@ Partial Class StartupControl_Form
     ''' </summary>
     Private Sub Update_ResourcesPanelText()
 
-        PNL_GettingStartedBanner.Caption = CommonStrings.ToUpperRENVEVIA(GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupSTARTUP_CONTROL, "Resources", "", "", "", "", "", ""))
+        PNL_GettingStartedBanner.Caption = CommonStrings.ToUpperAFT(GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupSTARTUP_CONTROL, "Resources", "", "", "", "", "", ""))
         LBL_CurrentVersion.Text = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupSTARTUP_CONTROL, "Current Version", "", "", "", "", "", "")
         LBL_VerHdngInstalled.Text = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupSTARTUP_CONTROL, "Installed", "", "", "", "", "", "")
         LBL_VerHdngLatest.Text = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupSTARTUP_CONTROL, "Latest", "", "", "", "", "", "")

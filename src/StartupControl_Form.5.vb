@@ -144,7 +144,7 @@ Partial Friend Class StartupControl_Form
 
             ' The application number selects which product's release information the service
             ' returns.
-            Notifications = client.AFTGetApplicationInfo(GetAppNumber(""))
+            Notifications = client.RENVEVIAGetApplicationInfo(GetAppNumber(""))
 
             client.Close()
         Catch ex As Exception

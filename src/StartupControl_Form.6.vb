@@ -14,7 +14,7 @@ Partial Friend Class StartupControl_Form
 
             ' The lookup key stays in mixed case and only the translated result is upper-cased for
             ' the banner.
-            PNL_OpenModelBanner.Caption = CommonStrings.ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Open A Model"))
+            PNL_OpenModelBanner.Caption = CommonStrings.ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Open A Model"))
             ' The two leading spaces indent the header text inside its label. The other section
             ' headers use the same padding.
             LBL_MyFilesHeader.Text = "  " & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "My Files")
@@ -22,7 +22,7 @@ Partial Friend Class StartupControl_Form
             BTN_BrowseToFile.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Browse to a File") & "..."
             BTN_ShowExamples.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Browse to Examples") & "..."
 
-            PNL_FastTrackBanner.Caption = CommonStrings.ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Start a New Model"))
+            PNL_FastTrackBanner.Caption = CommonStrings.ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Start a New Model"))
 
             LBL_ModulesHeader.Text = "  " & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Activate Modules (license needed)")
             CHK_XTS.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "XTS (Time Simulation)")
@@ -48,7 +48,7 @@ Partial Friend Class StartupControl_Form
             ' The lookup key is built at run time with the application name and literal quotes
             ' inside it. The language table must hold that exact composed string for a translation
             ' to be found.
-            OPT_Water.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Use " & RENVEVIAAppName & " Standard ""Air""")
+            OPT_Water.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Use " & AFTAppName & " Standard ""Air""")
             OPT_RecentFluid.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Select A Recently Used Fluid")
             ' Pressure comes from the general group and Temperature from the system properties
             ' group, not the startup group. Each key must exist in the group named here.
@@ -71,7 +71,7 @@ Partial Friend Class StartupControl_Form
             LBL_ModelingPrefHeader.Text = "  " & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Modeling Preferences")
             BTN_BuildModel.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Start Building Model")
 
-            PNL_ModelingPrefPanelBanner.Caption = CommonStrings.ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Modeling Preferences"))
+            PNL_ModelingPrefPanelBanner.Caption = CommonStrings.ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Modeling Preferences"))
 
             FRM_UnitSystem.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Unit System")
             OPT_UnitSystem_US.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "US Only")
@@ -113,7 +113,7 @@ Partial Friend Class StartupControl_Form
             LBL_DefaultMaterial.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Select the Default Pipe Material")
             LBL_PipeMatNote.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Note: The pipe materials can be selected using the Library Manager")
 
-            FRM_EnableNFPA.RENVEVIAText = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Enable NFPA")
+            FRM_EnableNFPA.AFTText = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Enable NFPA")
 
             FRM_Configuration.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Configuration")
             OPT_QuickEasy.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Quick and Easy")

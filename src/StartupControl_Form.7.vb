@@ -16,7 +16,7 @@ Partial Friend Class StartupControl_Form
                 ' The prefix names the fluid's source database. Chempak and Chempak user share one
                 ' prefix, as do the two REFPROP types. Any other type gets no prefix.
                 Select Case RecentFluidList(Counter).FluidDBType
-                    Case FluidDatabaseTypeEnum.fluiddbRENVEVIA : programname = RENVEVIAAppName & ": "
+                    Case FluidDatabaseTypeEnum.fluiddbRENVEVIA : programname = AFTAppName & ": "
                     Case FluidDatabaseTypeEnum.fluiddbChempak, FluidDatabaseTypeEnum.fluiddbChempakUser : programname = "Chempak: "
                     Case FluidDatabaseTypeEnum.fluiddbRefpropComp, FluidDatabaseTypeEnum.fluiddbRefpropMix : programname = "NIST REFPROP: "
                     Case FluidDatabaseTypeEnum.fluiddbSteam : programname = "SteamCalc: "

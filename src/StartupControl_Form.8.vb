@@ -239,9 +239,9 @@ Partial Class StartupControl_Form
             If LanguageObj.OutputLanguage <> LST_Lanquage.RENVEVIAListSelectedValue Then
                 Kchangwaxpoly = -1
             End If
-            If FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line And OPT_DrawModeIsometric.Checked Then
+            If FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line And OPT_DrawModeIsometric.Checked Then
                 Kchangwaxpoly = -1
-            ElseIf FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric And OPT_DrawMode2D.Checked Then
+            ElseIf FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric And OPT_DrawMode2D.Checked Then
                 Kchangwaxpoly = -1
             End If
             If CHK_ShowGrid.Checked <> WorkspacePref.ShowGrid Then
@@ -254,9 +254,9 @@ Partial Class StartupControl_Form
             End If
             ' An unchecked box corresponds to NFPAmodeUnavailable when saving; any nonzero mode
             ' counts as enabled here.
-            If FRM_EnableNFPA.RENVEVIACheckBox.Checked And GeneralPref.NFPAAccessMode = NFPAmodeEnum.NFPAmodeUnavailable Then
+            If FRM_EnableNFPA.AFTCheckBox.Checked And GeneralPref.NFPAAccessMode = NFPAmodeEnum.NFPAmodeUnavailable Then
                 Kchangwaxpoly = -1
-            ElseIf FRM_EnableNFPA.RENVEVIACheckBox.Checked = False And GeneralPref.NFPAAccessMode <> 0 Then
+            ElseIf FRM_EnableNFPA.AFTCheckBox.Checked = False And GeneralPref.NFPAAccessMode <> 0 Then
                 Kchangwaxpoly = -1
             End If
             Dim DialogAnswer As Integer = CheckForOutputControlUnitChange(Kchangwaxpoly)
@@ -322,7 +322,7 @@ Partial Class StartupControl_Form
             ParameterData.DefaultMaterial = LST_DefaultMaterial.RENVEVIAListSelectedNameText
         End If
 
-        If FRM_EnableNFPA.RENVEVIACheckBox.Checked Then
+        If FRM_EnableNFPA.AFTCheckBox.Checked Then
             GeneralPref.NFPAAccessMode = NFPAmodeEnum.NFPAmodeExhaustive
             ' The previous NFPAHWValue is kept when the text is empty, not numeric or not above
             ' zero.

@@ -135,7 +135,7 @@ Partial Friend Class StartupControl_Form
 
         'Load language object items
         LST_Lanquage.BindStart()
-        LST_Lanquage.AFTListAdd(LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "English", "", "", "", "", "", ""), 0)
+        LST_Lanquage.RENVEVIAListAdd(LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "English", "", "", "", "", "", ""), 0)
         Dim Lang As String
 
         Dim E As Integer
@@ -173,7 +173,7 @@ Partial Friend Class StartupControl_Form
             E = FileExists(FullName)
             ' FileExists returns 0 when the file is missing.
             If E = 0 Then Continue For
-            LST_Lanquage.AFTListAdd(Lang, Count)
+            LST_Lanquage.RENVEVIAListAdd(Lang, Count)
         Next
 
         If Not String.IsNullOrEmpty(LanguageObj.UserFileName) Then
@@ -181,12 +181,12 @@ Partial Friend Class StartupControl_Form
             E = FileExists(FullName)
             If E <> 0 Then
                 Lang = LanguageObj.GetUserLanguage()
-                LST_Lanquage.AFTListAdd(Lang, 99)
+                LST_Lanquage.RENVEVIAListAdd(Lang, 99)
             End If
         End If
         LST_Lanquage.BindEnd()
         ' Runs after BindEnd so every available language is in the list.
-        LST_Lanquage.AFTListSetSelectedItem(LanguageObj.OutputLanguage, True)
+        LST_Lanquage.RENVEVIAListSetSelectedItem(LanguageObj.OutputLanguage, True)
 
         'load workspace preferences
         If WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Isometric Then
@@ -203,11 +203,11 @@ Partial Friend Class StartupControl_Form
         Dim NumMat As Integer
         With LST_DefaultMaterial
             .BindStart()
-            .AFTListAdd("(" & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "None", "", "", "", "", "", "") & ")", -1)
+            .RENVEVIAListAdd("(" & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "None", "", "", "", "", "", "") & ")", -1)
             NumMat = NumberOfPipeMaterials
             ' PipeMaterialList is read from 1 to NumberOfPipeMaterials here.
             For Count = 1 To NumMat
-                .AFTListAdd(PipeMaterialList(Count).Name, Count)
+                .RENVEVIAListAdd(PipeMaterialList(Count).Name, Count)
             Next
             .BindEnd()
         End With
@@ -215,7 +215,7 @@ Partial Friend Class StartupControl_Form
 
         ' Load default pipe material
         If Not EmptyString(ParameterData.DefaultMaterial) Then
-            LST_DefaultMaterial.AFTListSetSelectedItem(ParameterData.DefaultMaterial, True)
+            LST_DefaultMaterial.RENVEVIAListSetSelectedItem(ParameterData.DefaultMaterial, True)
         End If
 
         Load_PressureAbsolute_Units(CMB_AmbientPressureUnits)

@@ -3,7 +3,7 @@ Partial Class StartupControl_Form
 
     Friend WithEvents PNL_Banner As Panel
     Friend WithEvents PNL_OpenModel As Panel
-    Friend WithEvents PNL_OpenModelBanner As RENVEVIAPanel
+    Friend WithEvents PNL_OpenModelBanner As AFTPanel
     Friend WithEvents BTN_BrowseToFile As Button
     Friend WithEvents LBL_OtherFilesHeader As Label
     Friend WithEvents LLBL_File3 As LinkLabel
@@ -14,11 +14,11 @@ Partial Class StartupControl_Form
     Friend WithEvents LLBL_File4 As LinkLabel
     Friend WithEvents BTN_ShowExamples As Button
     Friend WithEvents PNL_GettingStarted As Panel
-    Friend WithEvents PNL_GettingStartedBanner As RENVEVIAPanel
+    Friend WithEvents PNL_GettingStartedBanner As AFTPanel
     Friend WithEvents PNL_FastTrack As Panel
     Friend WithEvents LBL_WorkingFluidHeader As Label
     Friend WithEvents LBL_ModelingPrefHeader As Label
-    Friend WithEvents PNL_FastTrackBanner As RENVEVIAPanel
+    Friend WithEvents PNL_FastTrackBanner As AFTPanel
     Friend WithEvents OPT_RecentFluid As RadioButton
     Friend WithEvents LBL_FluidTemperature As Label
     Friend WithEvents TXT_Temperature As TextBox
@@ -51,7 +51,7 @@ Partial Class StartupControl_Form
     Friend WithEvents CHK_PFA As CheckBox
     Public WithEvents LBL_PFA As Label
     Friend WithEvents PNL_ModelingPrefContainer As Panel
-    Friend WithEvents PNL_ModelingPrefPanelBanner As RENVEVIAPanel
+    Friend WithEvents PNL_ModelingPrefPanelBanner As AFTPanel
     Friend WithEvents PNL_ModelingPref As Panel
     Public WithEvents BTN_Discard As Button
     Friend WithEvents NavBarControl1 As DevExpress.XtraNavBar.NavBarControl

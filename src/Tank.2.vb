@@ -23,7 +23,6 @@ Partial Class Tank
     Private mvarEventFirstObjectIndex() As Integer
     Private mvarEventSecondObjectIndex() As Integer
 
-    Public Property OptimizeFlag As Integer 'Used during optimization calibration runs
     ''' <summary>
     ''' This is indexed by connection slot from 1, in the same order as the parent junction's pipes.
     ''' </summary>

@@ -549,10 +549,10 @@ Partial Friend Class Tank
     ''' Checks each list item whose Value is a parameter ID that is currently chosen, and clears all
     ''' the others.
     ''' </summary>
-    Friend Sub SelectJctTypeMDParamsInListBox(LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(LocalList As RENVEVIACheckedListBox)
         With LocalList
-            For i As Integer = 0 To .AFTList.Count - 1
-                .SetItemChecked(i, JctTypeMDParamIsSelected(LocalList.AFTList(i).Value))
+            For i As Integer = 0 To .RENVEVIAList.Count - 1
+                .SetItemChecked(i, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(i).Value))
             Next i
         End With
     End Sub

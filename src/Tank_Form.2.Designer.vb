@@ -1,7 +1,7 @@
 Partial Class Tank_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_EventParameter_SecondEvent As Label
     Public WithEvents LBL_EventValue_SecondEvent As Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As Label
@@ -10,9 +10,9 @@ Partial Class Tank_Form
     Public WithEvents FRM_ApplyTransient As GroupBox
     Public WithEvents OPT_ApplyTransient_Ignore As RadioButton
     Public WithEvents OPT_ApplyTransient_None As RadioButton
-    Public WithEvents CMB_TransientModel As AFTComboBox
+    Public WithEvents CMB_TransientModel As RENVEVIAComboBox
     Public WithEvents LBL_TransientType As Label
-    Public WithEvents TAB_PipeDepthAndLossCoefficiencts As AFTTabPage
+    Public WithEvents TAB_PipeDepthAndLossCoefficiencts As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_2 As Panel
     Public WithEvents FRM_DepthType As GroupBox
     Public WithEvents OPT_TableTab_DepthType_Depth As RadioButton
@@ -32,7 +32,7 @@ Partial Class Tank_Form
     Public WithEvents GRD_TankVolume As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents BTN_MakePipesSame As Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_ReservoirModel As AFTTabPage
+    Public WithEvents TAB_ReservoirModel As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_0 As Panel
     Public WithEvents CHK_SamePipeElev As CheckBox
     Public WithEvents LBL_ReferenceElev As Label

@@ -55,7 +55,7 @@ Partial Friend Class Tank_Form
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()>
-    Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+    Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
         ' Managed parts are released only on the explicit Dispose path. When Disposing is False
         ' (finalizer), only the base class runs.
         If Disposing Then
@@ -73,14 +73,14 @@ Partial Friend Class Tank_Form
 
     'Required by the Windows Form Designer
 
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents CMB_ElevationUnits As SelteVel
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox

@@ -75,7 +75,7 @@ Partial Class Tank_Form
 
     Friend WithEvents IMG_ReservoirDiagram As System.Windows.Forms.PictureBox
 
-    Public WithEvents TAB_TankModel As CodeBase.AFTTabPage
+    Public WithEvents TAB_TankModel As CodeBase.RENVEVIATabPage
 
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
 
@@ -91,7 +91,7 @@ Partial Class Tank_Form
 
     Public WithEvents CMB_TankTemperatureUnits As CodeBase.SelteVel
 
-    Public WithEvents CMB_TankFluid As CodeBase.AFTComboBox
+    Public WithEvents CMB_TankFluid As CodeBase.RENVEVIAComboBox
 
     Public WithEvents LBL_TankPressure As System.Windows.Forms.Label
 
@@ -101,7 +101,7 @@ Partial Class Tank_Form
 
     Public WithEvents CHK_BalanceTankEnergy As System.Windows.Forms.CheckBox
 
-    Public WithEvents TAB_Specs As CodeBase.AFTTab
+    Public WithEvents TAB_Specs As CodeBase.RENVEVIATab
 
     Friend WithEvents OPT_HeatType_Enthalpy As System.Windows.Forms.RadioButton
 

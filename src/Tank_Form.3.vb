@@ -12,8 +12,6 @@ Partial Class Tank_Form
 
 #Region " Windows Form Designer generated code "
 
-    Private Property tt As ToolTip
-
 #End Region
 
 #Region " iCommon Junction Form Implementation "

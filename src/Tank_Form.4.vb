@@ -17,12 +17,12 @@ Partial Friend Class Tank_Form
     Implements iCommonJunctionForm
     Implements iCommonJunctionTransientform
 
-    Public WithEvents TAB_Status As AFTTabPage
-    Public WithEvents TAB_Notes As AFTTabPage
+    Public WithEvents TAB_Status As RENVEVIATabPage
+    Public WithEvents TAB_Notes As RENVEVIATabPage
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
-    Public WithEvents TAB_Transient As AFTTabPage
+    Public WithEvents TAB_Transient As RENVEVIATabPage
 
     ''' <summary>
     ''' Each call returns a new button that is not placed on the form.
@@ -459,11 +459,11 @@ Partial Friend Class Tank_Form
 
         If String.IsNullOrEmpty(SelectedText) Then
             Exit Sub
-        ElseIf SelectedText = "Parent Junction Data" And CMB_SameAs.AFTListGetIndex(CMB_SameAs.SelectedItem.value) = 0 Then
-            selectedItemValue = CMB_SameAs.AFTListSelectedValue()
+        ElseIf SelectedText = "Parent Junction Data" And CMB_SameAs.RENVEVIAListGetIndex(CMB_SameAs.SelectedItem.value) = 0 Then
+            selectedItemValue = CMB_SameAs.RENVEVIAListSelectedValue()
             CopyOtherJct(selectedItemValue, 0, True)
         Else
-            selectedItemValue = CMB_SameAs.AFTListSelectedValue()
+            selectedItemValue = CMB_SameAs.RENVEVIAListSelectedValue()
             OldJctTag = JctObj(selectedItemValue).Number
             ' Choosing the junction being edited does nothing.
             If selectedItemValue = CurrentJctIndex Then
@@ -587,7 +587,7 @@ Partial Friend Class Tank_Form
 
             ' A missing maximum pressure only produces a warning. ErrorsExist is not set, so the
             ' form still closes.
-            Dim MaxPressureMissing As Boolean = OPT_ReservoirModel_FiniteClosed.Checked And String.IsNullOrEmpty(TXT_MaxPressure.Text) And CMB_TransientModel.AFTListSelectedValue() = 3
+            Dim MaxPressureMissing As Boolean = OPT_ReservoirModel_FiniteClosed.Checked And String.IsNullOrEmpty(TXT_MaxPressure.Text) And CMB_TransientModel.RENVEVIAListSelectedValue() = 3
             Dim TransientDataEntered As Boolean = GridHasData(Me.GRD_TransientData_FirstTransient, 1, 1, 2, True)
             If MaxPressureMissing And TransientDataEntered Then
                 StringBuilder.Clear()
@@ -625,7 +625,7 @@ Partial Friend Class Tank_Form
         RowForStartFromSteady = 1
         ' With a transient model other than 3 and a time-based start, row 1 of the first grid is
         ' not checked.
-        If Me.CMB_TransientModel.AFTListSelectedValue <> 3 Then
+        If Me.CMB_TransientModel.RENVEVIAListSelectedValue <> 3 Then
             If Me.OPT_StartTransient_Time.Checked Then RowForStartFromSteady = 2
         End If
 

@@ -23,9 +23,9 @@ Partial Friend Class Tank_Form
             ValidateInput(TXT_EventValue_SecondEvent, New List(Of Func(Of String)) From {Function() ValidateRequiredInput(TXT_EventValue_SecondEvent), Function() ValidateNumericInput(TXT_EventValue_SecondEvent)}, tt)
             ' Liquid elevation is not required when Known_Initially is 1, but any text in it must
             ' still be numeric.
-            ValidateInput(TXT_LiquidElevation, New List(Of Func(Of String)) From {Function() If(CMB_Known_Initially.AFTListSelectedValue.Equals(1), Nothing, ValidateRequiredInput(TXT_LiquidElevation)), Function() ValidateNumericInput(TXT_LiquidElevation)}, tt)
+            ValidateInput(TXT_LiquidElevation, New List(Of Func(Of String)) From {Function() If(CMB_Known_Initially.RENVEVIAListSelectedValue.Equals(1), Nothing, ValidateRequiredInput(TXT_LiquidElevation)), Function() ValidateNumericInput(TXT_LiquidElevation)}, tt)
             ' Surface pressure is likewise optional when Known_Initially is 2.
-            ValidateInput(TXT_SurfacePressure, New List(Of Func(Of String)) From {Function() If(CMB_Known_Initially.AFTListSelectedValue.Equals(2), Nothing, ValidateRequiredInput(TXT_SurfacePressure)), Function() ValidateNumericInput(TXT_SurfacePressure), Function() ValidateSpecWinPressure(TXT_SurfacePressure, CMB_SurfacePressureUnits, "surface pressure", True)}, tt)
+            ValidateInput(TXT_SurfacePressure, New List(Of Func(Of String)) From {Function() If(CMB_Known_Initially.RENVEVIAListSelectedValue.Equals(2), Nothing, ValidateRequiredInput(TXT_SurfacePressure)), Function() ValidateNumericInput(TXT_SurfacePressure), Function() ValidateSpecWinPressure(TXT_SurfacePressure, CMB_SurfacePressureUnits, "surface pressure", True)}, tt)
             TXT_Polytropic.Controls.Clear()
             ValidateInput(TXT_Polytropic, New List(Of Func(Of String)) From {Function() ValidateRequiredInput(TXT_Polytropic), Function() ValidateNumericInput(TXT_Polytropic)}, tt)
             ValidateInput(TXT_TankArea, New List(Of Func(Of String)) From {Function() ValidateRequiredInput(TXT_TankArea), Function() ValidateNumericInput(TXT_TankArea)}, tt)
@@ -80,7 +80,7 @@ Partial Friend Class Tank_Form
         ' And evaluates every operand, so GridHasData runs even when the other conditions are
         ' already false. The message only appears for a closed finite reservoir with an empty
         ' maximum, transient model 3 and data in the first transient grid.
-        Return If(OPT_ReservoirModel_FiniteClosed.Checked And String.IsNullOrEmpty(TXT_MaxPressure.Text) And CMB_TransientModel.AFTListSelectedValue = 3 And GridHasData(GRD_TransientData_FirstTransient, 1, 1, 2, True), "Transient relief pressure data is entered but no Limit Maximum Pressure was entered.", Nothing)
+        Return If(OPT_ReservoirModel_FiniteClosed.Checked And String.IsNullOrEmpty(TXT_MaxPressure.Text) And CMB_TransientModel.RENVEVIAListSelectedValue = 3 And GridHasData(GRD_TransientData_FirstTransient, 1, 1, 2, True), "Transient relief pressure data is entered but no Limit Maximum Pressure was entered.", Nothing)
     End Function
 
     Private Function Validate_MaxPressureGreaterThanMin() As String

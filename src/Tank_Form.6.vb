@@ -146,11 +146,11 @@ Partial Friend Class Tank_Form
             ' Text that is not a number is flagged only in the loss factor columns, but a negative
             ' number is flagged in any column.
             If E.Col = 2 Or E.Col = 3 Then
-                E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, rect)
+                E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
             End If
         Else    'numeric
             If CommonNumbers.CSingle(content, False, False) < 0 Then         'this is an error condition
-                E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, rect)
+                E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
             Else
             End If
         End If
@@ -178,7 +178,7 @@ Partial Friend Class Tank_Form
                     Dim y As Integer = CInt(e.Bounds.Top + (e.Bounds.Height - iconSize.Height) / 2)
                     Dim rect As New Rectangle(x, y, iconSize.Width, iconSize.Height)
                     e.DrawCell()
-                    e.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, rect)
+                    e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
                 End If
             End If
 

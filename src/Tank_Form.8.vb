@@ -78,7 +78,7 @@ Partial Class Tank_Form
 
         Dim parentObjIndex As Integer = ComponentData.ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If parentObjIndex > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", parentObjIndex) 'convert index from zero based in the scenario collection to 1 based for GetSpec
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", parentObjIndex) 'convert index from zero based in the scenario collection to 1 based for GetSpec
             ' The parent entry is only added to the list; nothing is selected, so no data is
             ' copied from it during load.
             CMB_SameAs.SelectedIndex = -1
@@ -131,7 +131,7 @@ Partial Class Tank_Form
     End Sub
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         With LST_Undefined
-            If .AFTList.Count > 0 Then .SelectedIndex = -1
+            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
     ''' <summary>

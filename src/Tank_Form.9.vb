@@ -8,20 +8,20 @@ Partial Friend Class Tank_Form
 	Implements iCommonJunctionForm
 	Implements iCommonJunctionTransientform
 
-	Public WithEvents TAB_Sizing As CodeBase.AFTTabPage
+	Public WithEvents TAB_Sizing As CodeBase.RENVEVIATabPage
 	Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
 	Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
-	Public WithEvents LST_CostsInfo As AFTListBox
+	Public WithEvents LST_CostsInfo As RENVEVIAListBox
 	Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
 	Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
 	Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
 	Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
 	Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
-	Public WithEvents TAB_TransientData As CodeBase.AFTTab
-	Public WithEvents TAB_TransientData_FirstTransient As CodeBase.AFTTabPage
+	Public WithEvents TAB_TransientData As CodeBase.RENVEVIATab
+	Public WithEvents TAB_TransientData_FirstTransient As CodeBase.RENVEVIATabPage
 
 	Private Sub LoadTransientGridHeaders()
 		'If the program is not running XTS return
@@ -48,8 +48,8 @@ Partial Friend Class Tank_Form
 				' reservoir option is checked, the column 2 and 3 headers keep their old text.
 				If OPT_ReservoirModel_InfiniteReservoir.Checked Then
 					If OPT_AbsoluteTransient_Absolute.Checked Then
-						.set_TextMatrix(0, 2, "Tank" & vbCrLf & "Pressure" & vbCrLf & "(" & CMB_TankPressureUnits.AFTListSelectedNameDisplayText() & ")")
-						.set_TextMatrix(0, 3, "Tank" & vbCrLf & "Temperature" & vbCrLf & "(" & CMB_TankTemperatureUnits.AFTListSelectedNameDisplayText() & ")")
+						.set_TextMatrix(0, 2, "Tank" & vbCrLf & "Pressure" & vbCrLf & "(" & CMB_TankPressureUnits.RENVEVIAListSelectedNameDisplayText() & ")")
+						.set_TextMatrix(0, 3, "Tank" & vbCrLf & "Temperature" & vbCrLf & "(" & CMB_TankTemperatureUnits.RENVEVIAListSelectedNameDisplayText() & ")")
 
 					Else
 						.set_TextMatrix(0, 2, "% Tank" & vbCrLf & "Pressure" & vbCrLf & "of Steady State")
@@ -58,8 +58,8 @@ Partial Friend Class Tank_Form
 					End If
 				ElseIf OPT_ReservoirModel_FiniteClosed.Checked Then
 					If OPT_AbsoluteTransient_Absolute.Checked Then
-						.set_TextMatrix(0, 2, "External Heat Added" & vbCrLf & "(" & CMB_HeatUnits.AFTListSelectedNameDisplayText() & ")")
-						.set_TextMatrix(0, 3, "Volume" & vbCrLf & "(" & CMB_InitialVolumeUnits.AFTListSelectedNameDisplayText() & ")")
+						.set_TextMatrix(0, 2, "External Heat Added" & vbCrLf & "(" & CMB_HeatUnits.RENVEVIAListSelectedNameDisplayText() & ")")
+						.set_TextMatrix(0, 3, "Volume" & vbCrLf & "(" & CMB_InitialVolumeUnits.RENVEVIAListSelectedNameDisplayText() & ")")
 
 					Else
 						.set_TextMatrix(0, 2, "% Tank" & vbCrLf & "Pressure" & vbCrLf & "of Steady State")
@@ -415,7 +415,7 @@ Partial Friend Class Tank_Form
 		Else
 			TAB_Sizing.TabVisible = False
 		End If
-		Result = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
+		Result = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
 		' A complexity level of 100 or more hides the design alerts and sizing tabs and moves the
 		' icon frame 7 below the display frame.
 		If Not (ComplexityLevel < 100) Then

@@ -1,13 +1,13 @@
 Partial Class Tank_Form
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents BTN_EditTransGrid_FirstTransient As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTransGrid_FirstTransient As AFTButtonSplit
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
-    Friend WithEvents BTN_EditTransGrid_SecondTransient As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTransGrid_SecondTransient As AFTButtonSplit
     Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
     Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic

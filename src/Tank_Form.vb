@@ -88,7 +88,6 @@ Partial Friend Class Tank_Form
   Private ReservoirTypeFiniteClosed As Integer
 
   'Internal Data Coloring variables
-  Friend RENVEVIAComboBoxesInitialized, RENVEVIAListBoxesInitialized As Boolean
 
   'Junction form variables
   Private mvarFormUsage As GlobalDeclarations.specwinUsageEnum

@@ -27,7 +27,7 @@
         Me.GRD_TeeArrangementInvalid = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Me.LBL_Message = New System.Windows.Forms.Label
         Me.BTN_Cancel = New System.Windows.Forms.Button
-        Me.PNL_YesNoOkCancel = New CodeBase.RENVEVIAPanel
+        Me.PNL_YesNoOkCancel = New CodeBase.AFTPanel
         Me.LBL_Question = New System.Windows.Forms.Label
         Me.IMG_Msgbox = New System.Windows.Forms.PictureBox
         Me.BTN_OK = New System.Windows.Forms.Button
@@ -42,7 +42,7 @@
         Me.BTN_Copy.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Copy.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Copy.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Copy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.BTN_Copy.Image = My.Resources.Resources.aft16_Copy
         Me.BTN_Copy.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Copy.Location = New System.Drawing.Point(298, 307)
         Me.BTN_Copy.Name = "BTN_Copy"
@@ -58,7 +58,7 @@
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(381, 307)
         Me.BTN_Help.Name = "BTN_Help"
@@ -106,7 +106,7 @@
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(230, 58)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -170,7 +170,7 @@
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(131, 58)
         Me.BTN_OK.Name = "BTN_OK"
@@ -209,7 +209,7 @@
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents GRD_TeeArrangementInvalid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_Message As System.Windows.Forms.Label
-    Friend WithEvents PNL_YesNoOkCancel As CodeBase.RENVEVIAPanel
+    Friend WithEvents PNL_YesNoOkCancel As CodeBase.AFTPanel
     Public WithEvents IMG_Msgbox As System.Windows.Forms.PictureBox
     Public WithEvents LBL_Question As System.Windows.Forms.Label
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button

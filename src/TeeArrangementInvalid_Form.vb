@@ -36,7 +36,7 @@ Friend Class TeeArrangementInvalid_Form
             Me.Location = New System.Drawing.Point((CInt(Owner.Left + Owner.Width / 2 - Me.Width / 2)), (CInt(Owner.Top + Owner.Height / 2 - Me.Height / 2)))
         End If
 
-        LBL_Message.Text = "The following Tee/Wye junctions are specified with the auto-arrangement option, but " & GlobalDeclarations.RENVEVIAAppName & " detected that these junctions have a specified Workspace arrangement of pipes that is different from the Tee/Wye Property Window arrangement." & vbNewLine & vbNewLine
+        LBL_Message.Text = "The following Tee/Wye junctions are specified with the auto-arrangement option, but " & GlobalDeclarations.AFTAppName & " detected that these junctions have a specified Workspace arrangement of pipes that is different from the Tee/Wye Property Window arrangement." & vbNewLine & vbNewLine
 
         With LBL_Message
             .Text &= "For Detailed Tee/Wye junctions, the ordering of connected pipes matters to correctly compute the junction pressure drop in each connected leg. It is advised to verify the arrangement of the following tee/wye junctions in their associated property form before continuing the run."

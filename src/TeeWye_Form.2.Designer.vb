@@ -262,7 +262,7 @@ Partial Class TeeWye_Form
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(536, 90)
         Me.BTN_Help.Name = "BTN_Help"
@@ -278,7 +278,7 @@ Partial Class TeeWye_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(536, 34)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -293,7 +293,7 @@ Partial Class TeeWye_Form
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(536, 6)
         Me.BTN_OK.Name = "BTN_OK"
@@ -308,7 +308,7 @@ Partial Class TeeWye_Form
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(536, 62)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -1237,7 +1237,7 @@ Partial Class TeeWye_Form
         Me.OPT_Type_AreaChange.BackColor = System.Drawing.SystemColors.Control
         Me.OPT_Type_AreaChange.Cursor = System.Windows.Forms.Cursors.Default
         Me.OPT_Type_AreaChange.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OPT_Type_AreaChange.Image = My.Resources.Resources.renvevia_64x64_TeeAreaChange
+        Me.OPT_Type_AreaChange.Image = My.Resources.Resources.aft_64x64_TeeAreaChange
         Me.OPT_Type_AreaChange.Location = New System.Drawing.Point(9, 165)
         Me.OPT_Type_AreaChange.Name = "OPT_Type_AreaChange"
         Me.OPT_Type_AreaChange.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1252,7 +1252,7 @@ Partial Class TeeWye_Form
         Me.OPT_Type_Wye.BackColor = System.Drawing.SystemColors.Control
         Me.OPT_Type_Wye.Cursor = System.Windows.Forms.Cursors.Default
         Me.OPT_Type_Wye.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OPT_Type_Wye.Image = My.Resources.Resources.renvevia_64x64_Wye
+        Me.OPT_Type_Wye.Image = My.Resources.Resources.aft_64x64_Wye
         Me.OPT_Type_Wye.Location = New System.Drawing.Point(9, 235)
         Me.OPT_Type_Wye.Name = "OPT_Type_Wye"
         Me.OPT_Type_Wye.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1276,7 +1276,7 @@ Partial Class TeeWye_Form
         Me.OPT_Type_Sharp.BackColor = System.Drawing.SystemColors.Control
         Me.OPT_Type_Sharp.Cursor = System.Windows.Forms.Cursors.Default
         Me.OPT_Type_Sharp.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OPT_Type_Sharp.Image = My.Resources.Resources.renvevia_64x64_TeeSharp
+        Me.OPT_Type_Sharp.Image = My.Resources.Resources.aft_64x64_TeeSharp
         Me.OPT_Type_Sharp.Location = New System.Drawing.Point(9, 25)
         Me.OPT_Type_Sharp.Name = "OPT_Type_Sharp"
         Me.OPT_Type_Sharp.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1300,7 +1300,7 @@ Partial Class TeeWye_Form
         Me.OPT_Type_Rounded.BackColor = System.Drawing.SystemColors.Control
         Me.OPT_Type_Rounded.Cursor = System.Windows.Forms.Cursors.Default
         Me.OPT_Type_Rounded.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OPT_Type_Rounded.Image = My.Resources.Resources.renvevia_64x64_TeeRound
+        Me.OPT_Type_Rounded.Image = My.Resources.Resources.aft_64x64_TeeRound
         Me.OPT_Type_Rounded.Location = New System.Drawing.Point(9, 95)
         Me.OPT_Type_Rounded.Name = "OPT_Type_Rounded"
         Me.OPT_Type_Rounded.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1518,7 +1518,7 @@ Partial Class TeeWye_Form
         Me.BTN_Left.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Left.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Left.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Left.Image = My.Resources.Resources.renvevia16_RotateIconsLeft
+        Me.BTN_Left.Image = My.Resources.Resources.aft16_RotateIconsLeft
         Me.BTN_Left.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Left.Location = New System.Drawing.Point(23, 23)
         Me.BTN_Left.Name = "BTN_Left"
@@ -1533,7 +1533,7 @@ Partial Class TeeWye_Form
         Me.BTN_Right.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Right.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Right.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Right.Image = My.Resources.Resources.renvevia16_RotateIconsRight
+        Me.BTN_Right.Image = My.Resources.Resources.aft16_RotateIconsRight
         Me.BTN_Right.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.BTN_Right.Location = New System.Drawing.Point(224, 23)
         Me.BTN_Right.Name = "BTN_Right"

@@ -8,7 +8,7 @@ Partial Class TeeWye_Form
     ''' Junction_Mod.iCommonJunctionForm.
     ''' </summary>
     Public WithEvents FRM_TransCalcMethod As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_TansKCalc As AFTComboBox
+    Public WithEvents CMB_TansKCalc As RENVEVIAComboBox
     Public WithEvents TXT_MaxKValue As System.Windows.Forms.TextBox
     Public WithEvents LBL_MaxKValue As System.Windows.Forms.Label
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
@@ -18,7 +18,7 @@ Partial Class TeeWye_Form
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Public WithEvents BTN_Flip As System.Windows.Forms.Button
     Public WithEvents BTN_FlipY As System.Windows.Forms.Button
 
@@ -54,13 +54,13 @@ Partial Class TeeWye_Form
         End Set
     End Property
 
-    Public ReadOnly Property cCMB_CustomList As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -138,7 +138,7 @@ Partial Class TeeWye_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -194,7 +194,7 @@ Partial Class TeeWye_Form
     ''' Shared code asking for the specs tab receives TAB_Notes, so anything it adds to or selects
     ''' on that tab lands on the Notes tab page.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs As AFTTabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements Junction_Mod.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -310,9 +310,9 @@ Partial Class TeeWye_Form
     ''' The base-area combo, text and unit members all return new controls that belong to no form,
     ''' so text read back from them is never what was written.
     ''' </summary>
-    Public ReadOnly Property cCMB_BaseAreaType As AFTComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_BaseAreaType
         Get
-            Return New AFTComboBox()
+            Return New RENVEVIAComboBox()
         End Get
     End Property
 

@@ -9,6 +9,10 @@ Partial Friend Class TeeWye_Form
 
     Friend AFTComboBoxesInitialized As Boolean
     Friend AFTListBoxesInitialized As Boolean
+    ''' <summary>
+    ''' Field initializers run when the form is constructed, so this holds the saved-model flag as
+    ''' it stood when the dialog was created, not when it closes.
+    ''' </summary>
     Public ModelSavedStateAfterClose As ModelSaveFlagEnum = ModelSavedFlag
     Private Flip As Boolean = False
     Private AutoArranging As Boolean = False
@@ -22,9 +26,9 @@ Partial Friend Class TeeWye_Form
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
     Public WithEvents CHK_SyncArrangement As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Pipes_a As AFTComboBox
-    Public WithEvents CMB_Pipes_b As AFTComboBox
-    Public WithEvents CMB_Pipes_c As AFTComboBox
+    Public WithEvents CMB_Pipes_a As RENVEVIAComboBox
+    Public WithEvents CMB_Pipes_b As RENVEVIAComboBox
+    Public WithEvents CMB_Pipes_c As RENVEVIAComboBox
     Public WithEvents LBL_Pipes_a As System.Windows.Forms.Label
     Public WithEvents LBL_Pipes_b As System.Windows.Forms.Label
     Public WithEvents LBL_Pipes_c As System.Windows.Forms.Label
@@ -38,7 +42,7 @@ Partial Friend Class TeeWye_Form
     Public WithEvents FRA_Type As System.Windows.Forms.GroupBox
     Public WithEvents LBL_Angle As System.Windows.Forms.Label
     Public WithEvents LBL_Degree As System.Windows.Forms.Label
-    Public WithEvents TAB_TeeWyeModel As AFTTabPage
+    Public WithEvents TAB_TeeWyeModel As RENVEVIATabPage
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
@@ -129,7 +133,7 @@ Partial Friend Class TeeWye_Form
         End If
 
         Dim ErrString As Integer
-        ErrString = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
+        ErrString = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
 
 
         ' This runs after the cost block, so at level 100 or above the sizing tab is hidden

@@ -719,7 +719,7 @@ Partial Friend Class TeeWye_Form
 		Cancelled = False                           'set default value
 		JumpToJctIndex = 0
 		JumpToPipeIndex = 0
-		If RENVEVIAListBoxesInitialized = False Then Me.ForeColor = SystemColors.WindowText
+		If AFTListBoxesInitialized = False Then Me.ForeColor = SystemColors.WindowText
 		FRM_TransCalcMethod.Visible = False
 		SetFormObj()
 

@@ -39,12 +39,12 @@ Partial Friend Class TeeWye_Form
                             ' The label shows the absolute pipe number, but the item value keeps
                             ' the sign of PipeNumber. That signed value is what SetPipeOrder
                             ' receives on save.
-                            .AFTListAdd("P" & ToSTR(Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
+                            .RENVEVIAListAdd("P" & ToSTR(Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
                         Else
                             ' An empty slot adds "N/A" only while the list holds no more items
                             ' than PipeAngles.Count, which limits repeated "N/A" entries.
-                            If .AFTList.Count <= PipeAngles.Count Then
-                                .AFTListAdd("N/A", 0)
+                            If .RENVEVIAList.Count <= PipeAngles.Count Then
+                                .RENVEVIAListAdd("N/A", 0)
                             End If
                         End If
                     Next
@@ -61,10 +61,10 @@ Partial Friend Class TeeWye_Form
                     .BindStart()
                     For i = 1 To 3
                         If FormJctObj.PipeNumber(i) <> 0 Then
-                            .AFTListAdd("P" & ToSTR(Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
+                            .RENVEVIAListAdd("P" & ToSTR(Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
                         Else
-                            If .AFTList.Count <= PipeAngles.Count Then
-                                .AFTListAdd("N/A", 0)
+                            If .RENVEVIAList.Count <= PipeAngles.Count Then
+                                .RENVEVIAListAdd("N/A", 0)
                             End If
                         End If
                     Next
@@ -79,10 +79,10 @@ Partial Friend Class TeeWye_Form
                     .BindStart()
                     For i = 1 To 3
                         If FormJctObj.PipeNumber(i) <> 0 Then
-                            .AFTListAdd("P" & ToSTR(Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
+                            .RENVEVIAListAdd("P" & ToSTR(Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
                         Else
-                            If .AFTList.Count <= PipeAngles.Count Then
-                                .AFTListAdd("N/A", 0)
+                            If .RENVEVIAList.Count <= PipeAngles.Count Then
+                                .RENVEVIAListAdd("N/A", 0)
                             End If
                         End If
                     Next
@@ -334,7 +334,7 @@ Partial Friend Class TeeWye_Form
         ' "same as" data.
         lookupIndex = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If lookupIndex > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", lookupIndex)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", lookupIndex)
             CMB_SameAs.SelectedIndex = -1
         End If
 
@@ -371,7 +371,7 @@ Partial Friend Class TeeWye_Form
     Private Sub LST_Undefined_SelectedIndexChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         ' The status list is for display only. Any selection is cleared straight away.
         With LST_Undefined
-            If .AFTList.Count > 0 Then
+            If .RENVEVIAList.Count > 0 Then
                 .SelectedIndex = -1
             End If
         End With 'LST_Undefined
@@ -435,9 +435,9 @@ Partial Friend Class TeeWye_Form
             ' The pipe order is written only for a real junction, matching the disabled combos
             ' shown in global edit.
             If CurrentJctIndex > 0 Then
-                PipeOrder(1) = CMB_Pipes_a.AFTListSelectedValue()
-                PipeOrder(2) = CMB_Pipes_b.AFTListSelectedValue()
-                PipeOrder(3) = CMB_Pipes_c.AFTListSelectedValue()
+                PipeOrder(1) = CMB_Pipes_a.RENVEVIAListSelectedValue()
+                PipeOrder(2) = CMB_Pipes_b.RENVEVIAListSelectedValue()
+                PipeOrder(3) = CMB_Pipes_c.RENVEVIAListSelectedValue()
 
                 FormJctObj.JTeeWye.SetPipeOrder(FormJctObj, PipeOrder(1), PipeOrder(2), PipeOrder(3))
             End If
@@ -672,7 +672,7 @@ Partial Friend Class TeeWye_Form
             ChkCustomVal(CMB_CustomList)
         End If
 
-        new_A_value = CMB_Pipes_a.AFTList(new_A_index).Value
+        new_A_value = CMB_Pipes_a.RENVEVIAList(new_A_index).Value
 
         ' The duplicate check runs only for real pipes, so several combos may show "N/A" (value 0)
         ' at once.
@@ -729,7 +729,7 @@ Partial Friend Class TeeWye_Form
             ChkCustomVal(CMB_CustomList)
         End If
 
-        new_b_value = CMB_Pipes_b.AFTList(new_b_index).Value
+        new_b_value = CMB_Pipes_b.RENVEVIAList(new_b_index).Value
 
         If new_b_value <> 0 Then
             ' -- New selection is not "N/A"
@@ -781,7 +781,7 @@ Partial Friend Class TeeWye_Form
             ChkCustomVal(CMB_CustomList)
         End If
 
-        new_c_value = CMB_Pipes_c.AFTList(new_c_index).Value
+        new_c_value = CMB_Pipes_c.RENVEVIAList(new_c_index).Value
 
         If new_c_value <> 0 Then
             ' -- New selection is not "N/A"

@@ -190,7 +190,7 @@ Partial Friend Class TeeWye_Form
 			OPT_Type_Wye_CheckedChanged(Nothing, Nothing)
 			' AutoArrange is enabled only for non-isometric draw styles; this handler never
 			' disables it.
-			If FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle <> RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+			If FORMWorkspace.DiagramWS.AFTPipeDrawStyle <> AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
 				OPT_AutoArrange.Enabled = True
 			End If
 			If OPT_UserArrange.Checked = True Then
@@ -198,7 +198,7 @@ Partial Friend Class TeeWye_Form
 				If FormUsage = specwinUsageEnum.specwinUsageGlobalEdit Then 'Can't set Arrangement for global edit.
 					LBL_ArrangeWarning.Text = "Arrangement cannot be specified in Global Edit. Please revisit junctions individually to configure the diagram."
 				Else 'Only show the warning if not Global Edit.
-					LBL_ArrangeWarning.Text = "User arrangement is selected. Please ensure that the diagram below matches the system design. Click 'Auto' to have " & RENVEVIAAppName & " find the best arrangement (this may change the current layout)."
+					LBL_ArrangeWarning.Text = "User arrangement is selected. Please ensure that the diagram below matches the system design. Click 'Auto' to have " & AFTAppName & " find the best arrangement (this may change the current layout)."
 				End If
 			Else
 				' User chose AutoArrange.
@@ -325,7 +325,7 @@ Partial Friend Class TeeWye_Form
 	''' </summary>
 	Private Sub LST_DesignAlerts_ItemCheck(ByVal sender As Object, ByVal e As ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
 		If e.Index < 0 Then Exit Sub
-		Dim DASetID As Integer = CType(LST_DesignAlerts.Items.Item(e.Index), RENVEVIAListItem).Value
+		Dim DASetID As Integer = CType(LST_DesignAlerts.Items.Item(e.Index), AFTListItem).Value
 		Dim DAIndex As Integer
 		Dim DAUsed As Boolean = (e.NewValue <> CheckState.Unchecked)
 		DAIndex = DesignAlertMgr.GetDAIndexFromSetID(DASetID)

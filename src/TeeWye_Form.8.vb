@@ -52,7 +52,7 @@ Partial Class TeeWye_Form
     Private Sub OPT_UserArrange_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_UserArrange.CheckedChanged
         If LBL_ArrangeWarning.Text.Contains("successful") Then 'only show the warning on user choice of arrangement
             LBL_ArrangeWarning.Visible = True
-            LBL_ArrangeWarning.Text = "User arrangement is selected. Please ensure that the diagram below matches the system design. Click 'Auto' to have " & RENVEVIAAppName & " find the best arrangement (this may change the current layout)."
+            LBL_ArrangeWarning.Text = "User arrangement is selected. Please ensure that the diagram below matches the system design. Click 'Auto' to have " & AFTAppName & " find the best arrangement (this may change the current layout)."
             OPT_UserArrange.Checked = True
         End If
     End Sub
@@ -76,7 +76,7 @@ Partial Class TeeWye_Form
         ShowTooltip("Arrangement Mode", "Sync-Arrange will automatically synchronize A,B, and C Pipe connections with the Workspace Pipe layout." & vbCrLf &
                     "When the Pipe layout is changed on the Workspace, the A,B, and C Pipes will be re-evaluated." & vbCrLf & vbCrLf &
                     "User-Arrange will allow the user to choose the specific A,B, and C Pipes, which will remain as set regardless of Workspace Pipe layout." &
-                    If(FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric, vbCrLf & vbCrLf & "NOTE: Sync-Arrange is unavailable for Isometric Drawing Mode", ""))
+                    If(FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric, vbCrLf & vbCrLf & "NOTE: Sync-Arrange is unavailable for Isometric Drawing Mode", ""))
     End Sub
     Private Sub PIC_HelpArrangeMode_MouseLeave(sender As Object, e As System.EventArgs) Handles PIC_HelpArrangeMode.MouseLeave
         TTController.HideHint()

@@ -15,8 +15,8 @@ Partial Class TeeWye_Form
 	Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
 	Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
 	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Optional As AFTTabPage
-	Public WithEvents LST_CostsInfo As CodeBase.AFTListBox
+	Public WithEvents TAB_Optional As RENVEVIATabPage
+	Public WithEvents LST_CostsInfo As CodeBase.RENVEVIAListBox
 	Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
 	Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
@@ -24,16 +24,16 @@ Partial Class TeeWye_Form
 	Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
 	Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Sizing As AFTTabPage
+	Public WithEvents TAB_Sizing As RENVEVIATabPage
 	Public WithEvents BTN_ClearText As System.Windows.Forms.Button
 	Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
 	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Notes As AFTTabPage
-	Public WithEvents LST_Undefined As CodeBase.AFTListBox
+	Public WithEvents TAB_Notes As RENVEVIATabPage
+	Public WithEvents LST_Undefined As CodeBase.RENVEVIAListBox
 	Public WithEvents LBL_Undefined As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Status As AFTTabPage
-	Public WithEvents TAB_Specs As CodeBase.AFTTab
+	Public WithEvents TAB_Status As RENVEVIATabPage
+	Public WithEvents TAB_Specs As CodeBase.RENVEVIATab
 	Public WithEvents LBL_CustomList As System.Windows.Forms.Label
 	Public WithEvents LBL_SameAs As System.Windows.Forms.Label
 	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label

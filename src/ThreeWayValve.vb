@@ -1563,10 +1563,10 @@ Friend Class ThreeWayValve
     Friend Function JctTypeMDParamIsSelected(ByVal iMDParam As Integer) As Boolean
         JctTypeMDParamIsSelected = MDParamIndex(iMDParam) > 0
     End Function
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
         With LocalList
-            For i As Integer = 0 To .AFTList.Count - 1
-                .SetItemChecked(i, JctTypeMDParamIsSelected(LocalList.AFTList(i).Value))
+            For i As Integer = 0 To .RENVEVIAList.Count - 1
+                .SetItemChecked(i, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(i).Value))
             Next
         End With
     End Sub

@@ -70,7 +70,7 @@ Partial Class TransEventManager_Form
         'BTN_OK
         '
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.Location = New System.Drawing.Point(603, 330)
         Me.BTN_OK.Name = "BTN_OK"
         Me.BTN_OK.Size = New System.Drawing.Size(75, 27)
@@ -82,7 +82,7 @@ Partial Class TransEventManager_Form
         '
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.Location = New System.Drawing.Point(684, 330)
         Me.BTN_Cancel.Name = "BTN_Cancel"
         Me.BTN_Cancel.Size = New System.Drawing.Size(75, 27)
@@ -107,7 +107,7 @@ Partial Class TransEventManager_Form
         'BTN_Help
         '
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.Location = New System.Drawing.Point(765, 330)
         Me.BTN_Help.Name = "BTN_Help"
         Me.BTN_Help.Size = New System.Drawing.Size(75, 27)
@@ -138,7 +138,7 @@ Partial Class TransEventManager_Form
         Me.BTN_DupeMultiEvent.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_DupeMultiEvent.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_DupeMultiEvent.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_DupeMultiEvent.Image = My.Resources.Resources.RENVEVIA16_FlagsDupe
+        Me.BTN_DupeMultiEvent.Image = My.Resources.Resources.AFT16_FlagsDupe
         Me.BTN_DupeMultiEvent.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_DupeMultiEvent.Location = New System.Drawing.Point(173, 19)
         Me.BTN_DupeMultiEvent.Name = "BTN_DupeMultiEvent"
@@ -155,7 +155,7 @@ Partial Class TransEventManager_Form
         Me.BTN_RenameMultiConditionEvent.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_RenameMultiConditionEvent.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_RenameMultiConditionEvent.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_RenameMultiConditionEvent.Image = My.Resources.Resources.renvevia16_Label_Rename
+        Me.BTN_RenameMultiConditionEvent.Image = My.Resources.Resources.aft16_Label_Rename
         Me.BTN_RenameMultiConditionEvent.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_RenameMultiConditionEvent.Location = New System.Drawing.Point(339, 19)
         Me.BTN_RenameMultiConditionEvent.Name = "BTN_RenameMultiConditionEvent"
@@ -202,7 +202,7 @@ Partial Class TransEventManager_Form
         Me.BTN_LinkSimpleEvent.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_LinkSimpleEvent.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_LinkSimpleEvent.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_LinkSimpleEvent.Image = My.Resources.Resources.renvevia16_Flag_BlueAdd
+        Me.BTN_LinkSimpleEvent.Image = My.Resources.Resources.aft16_Flag_BlueAdd
         Me.BTN_LinkSimpleEvent.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_LinkSimpleEvent.Location = New System.Drawing.Point(505, 19)
         Me.BTN_LinkSimpleEvent.Name = "BTN_LinkSimpleEvent"
@@ -253,7 +253,7 @@ Partial Class TransEventManager_Form
         Me.BTN_AddMultiConditionEvent.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_AddMultiConditionEvent.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_AddMultiConditionEvent.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_AddMultiConditionEvent.Image = My.Resources.Resources.RENVEVIA16_FlagsNew
+        Me.BTN_AddMultiConditionEvent.Image = My.Resources.Resources.AFT16_FlagsNew
         Me.BTN_AddMultiConditionEvent.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_AddMultiConditionEvent.Location = New System.Drawing.Point(8, 19)
         Me.BTN_AddMultiConditionEvent.Name = "BTN_AddMultiConditionEvent"
@@ -270,7 +270,7 @@ Partial Class TransEventManager_Form
         Me.BTN_DeleteMultiConditionEvent.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_DeleteMultiConditionEvent.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_DeleteMultiConditionEvent.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_DeleteMultiConditionEvent.Image = My.Resources.Resources.renvevia16_Delete
+        Me.BTN_DeleteMultiConditionEvent.Image = My.Resources.Resources.aft16_Delete
         Me.BTN_DeleteMultiConditionEvent.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_DeleteMultiConditionEvent.Location = New System.Drawing.Point(671, 19)
         Me.BTN_DeleteMultiConditionEvent.Name = "BTN_DeleteMultiConditionEvent"
@@ -311,7 +311,7 @@ Partial Class TransEventManager_Form
         Me.BTN_DupeSimpleEvent.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_DupeSimpleEvent.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_DupeSimpleEvent.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_DupeSimpleEvent.Image = My.Resources.Resources.renvevia16_Flag_BlueDupe
+        Me.BTN_DupeSimpleEvent.Image = My.Resources.Resources.aft16_Flag_BlueDupe
         Me.BTN_DupeSimpleEvent.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_DupeSimpleEvent.Location = New System.Drawing.Point(173, 19)
         Me.BTN_DupeSimpleEvent.Name = "BTN_DupeSimpleEvent"
@@ -341,7 +341,7 @@ Partial Class TransEventManager_Form
         Me.BTN_DeleteSimpleEvent.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_DeleteSimpleEvent.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_DeleteSimpleEvent.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_DeleteSimpleEvent.Image = My.Resources.Resources.renvevia16_Delete
+        Me.BTN_DeleteSimpleEvent.Image = My.Resources.Resources.aft16_Delete
         Me.BTN_DeleteSimpleEvent.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_DeleteSimpleEvent.Location = New System.Drawing.Point(339, 19)
         Me.BTN_DeleteSimpleEvent.Name = "BTN_DeleteSimpleEvent"
@@ -359,7 +359,7 @@ Partial Class TransEventManager_Form
         Me.BTN_AddSimpleEvent.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_AddSimpleEvent.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.BTN_AddSimpleEvent.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_AddSimpleEvent.Image = My.Resources.Resources.renvevia16_Flag_BlueNew
+        Me.BTN_AddSimpleEvent.Image = My.Resources.Resources.aft16_Flag_BlueNew
         Me.BTN_AddSimpleEvent.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.BTN_AddSimpleEvent.Location = New System.Drawing.Point(7, 19)
         Me.BTN_AddSimpleEvent.Name = "BTN_AddSimpleEvent"
@@ -403,14 +403,14 @@ Partial Class TransEventManager_Form
         '
         'mAddMulti
         '
-        Me.mAddMulti.Image = My.Resources.Resources.RENVEVIA16_Flags
+        Me.mAddMulti.Image = My.Resources.Resources.AFT16_Flags
         Me.mAddMulti.Name = "mAddMulti"
         Me.mAddMulti.Size = New System.Drawing.Size(254, 22)
         Me.mAddMulti.Text = "Create Multi-Condition Event..."
         '
         'mRename
         '
-        Me.mRename.Image = My.Resources.Resources.renvevia16_Label_Rename
+        Me.mRename.Image = My.Resources.Resources.aft16_Label_Rename
         Me.mRename.Name = "mRename"
         Me.mRename.Size = New System.Drawing.Size(254, 22)
         Me.mRename.Text = "Rename Multi-Condition Event..."
@@ -428,7 +428,7 @@ Partial Class TransEventManager_Form
         '
         'mAddSub
         '
-        Me.mAddSub.Image = My.Resources.Resources.renvevia16_Flag_Blue
+        Me.mAddSub.Image = My.Resources.Resources.aft16_Flag_Blue
         Me.mAddSub.Name = "mAddSub"
         Me.mAddSub.Size = New System.Drawing.Size(254, 22)
         Me.mAddSub.Text = "Add Sub-Event"
@@ -440,7 +440,7 @@ Partial Class TransEventManager_Form
         '
         'mDelete
         '
-        Me.mDelete.Image = My.Resources.Resources.renvevia16_Delete
+        Me.mDelete.Image = My.Resources.Resources.aft16_Delete
         Me.mDelete.Name = "mDelete"
         Me.mDelete.Size = New System.Drawing.Size(254, 22)
         Me.mDelete.Text = "Delete"

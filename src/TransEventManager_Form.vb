@@ -154,15 +154,15 @@ Friend Class TransEventManager_Form
     Private Sub LST_SimpleEvents_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles LST_SimpleEvents.DrawItem
         ' The index is -1 when there is no item to draw, for example when the list is empty.
         If e.Index > -1 Then
-            Dim li As RENVEVIAListItem = CType(LST_SimpleEvents.Items(e.Index), RENVEVIAListItem)
+            Dim li As AFTListItem = CType(LST_SimpleEvents.Items(e.Index), AFTListItem)
             Dim rect As New RectangleF(e.Bounds.X + 18, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
             e.DrawBackground()
             ' The collection key is rebuilt from the item value, for example 7 becomes "S007". The
             ' 16x16 icon sits at the left edge and the text starts 18 px in.
             If TransientEventSimpleListLocal("S" & Format(li.Value, "000")).IsValid Then
-                e.Graphics.DrawImage(My.Resources.renvevia16_Flag_Blue, e.Bounds.Location.X, e.Bounds.Location.Y, 16, 16)
+                e.Graphics.DrawImage(My.Resources.aft16_Flag_Blue, e.Bounds.Location.X, e.Bounds.Location.Y, 16, 16)
             Else
-                e.Graphics.DrawImage(My.Resources.renvevia16_Flag_BlueIncomplete, e.Bounds.Location.X, e.Bounds.Location.Y, 16, 16)
+                e.Graphics.DrawImage(My.Resources.aft16_Flag_BlueIncomplete, e.Bounds.Location.X, e.Bounds.Location.Y, 16, 16)
             End If
             If e.State.HasFlag(DrawItemState.Selected) Then
                 e.Graphics.DrawString(li.Name, LST_SimpleEvents.Font, Brushes.White, rect)
@@ -410,7 +410,7 @@ Friend Class TransEventManager_Form
                 ' The lookup key is ToUpperRENVEVIA of the trimmed name with one trailing space
                 ' appended. The same dialog instance is shown again until the name is unique or
                 ' the user cancels, so the typed text is kept between attempts.
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperRENVEVIA(GetTextForm.TXT_Name.Text.Trim) & " ") Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(GetTextForm.TXT_Name.Text.Trim) & " ") Then
                     Common_Mod.ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
                 Else
                     AddMultiConditionEvent(GetTextForm.TXT_Name.Text.Trim)
@@ -510,7 +510,7 @@ Friend Class TransEventManager_Form
             If GetTextForm.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' The new name goes through the same uniqueness check as a new event before it is
                 ' written to both the collection and the tree node.
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperRENVEVIA(GetTextForm.TXT_Name.Text.Trim) & " ") Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(GetTextForm.TXT_Name.Text.Trim) & " ") Then
                     Common_Mod.ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
                 Else
                     TransientEventMultiConditionListLocal(sIndex).Name = GetTextForm.TXT_Name.Text.Trim
@@ -531,7 +531,7 @@ Friend Class TransEventManager_Form
         GetTextForm.LBL_Header.Text = "Duplicate Multi-Condition Event:"
         Do
             If GetTextForm.ShowDialog = Windows.Forms.DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperRENVEVIA(GetTextForm.TXT_Name.Text.Trim) & " ") Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(GetTextForm.TXT_Name.Text.Trim) & " ") Then
                     Common_Mod.ShowMessage("Choose a Unique Multi-Condition Event Name.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
                 Else
                     ' The source of the copy is the event keyed by EventMultiConditionCurrentID.

@@ -368,12 +368,12 @@ Partial Friend Class TransEvent_UC
         ' LoadEvent clears it at its end, and it is cleared again here.
         SetFonts(CType(Me, ContainerControl))
 
-        Dim tempItem As RENVEVIAListItem
+        Dim tempItem As AFTListItem
 
         LoadEventsinCombo(CMB_EventParameter)
 
         'Remove the timed event from the event types
-        For Each listitem As RENVEVIAListItem In CMB_EventParameter.RENVEVIAList
+        For Each listitem As AFTListItem In CMB_EventParameter.RENVEVIAList
             ' If more than one item has this value, only the last one found is removed.
             If listitem.Value = 31 Then tempItem = listitem
         Next

@@ -153,7 +153,7 @@ Friend Class TransferCNF_Form
 
         PipeObj(pipeindex) = New Pipe_Cls 'So components of the object will not be Nothing.
         PipeObj(pipeindex).PipeIndex = MaxPipeIndex
-        PipeObj(pipeindex).GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+        PipeObj(pipeindex).GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
 
         FORMWorkspace.DiagramWS.AllowSelect = False
 
@@ -183,7 +183,7 @@ Friend Class TransferCNF_Form
         FORMWorkspace.DiagramWS.Selection.Add(FORMWorkspace.GoCurrentPipe)
 
         'Update its label and change its autolabel index.
-        With FORMWorkspace.GoCurrentPipe.RENVEVIAPipe
+        With FORMWorkspace.GoCurrentPipe.AFTPipe
             .UpdateLabel(True)
         End With
         UpdateObjectLabel(FORMWorkspace.GoCurrentPipe)

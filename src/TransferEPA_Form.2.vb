@@ -610,7 +610,7 @@ Partial Friend Class TransferEPA_Form
             'Add vertices to pipes
 
             Dim thisPipeIndex As Integer
-            Dim verts As EPA_Vertex() = epa_file.GetVertices
+            Dim verts As EPANetFile.EPA_Vertex() = epa_file.GetVertices
             ' Index 0 of the vertex array is not read, and the loop begins at 1.
             For i As Integer = 1 To verts.Length - 1
                 thisPipeIndex = FindPipeIndexFromNumber(verts(i).Number, epa_file.GetPipes)

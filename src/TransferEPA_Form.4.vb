@@ -2,6 +2,7 @@ Imports AFT
 Imports DevExpress.Utils.Diagnostics
 Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraSpreadsheet.Model
+Imports CodeBase.EPANetFile
 
 Partial Friend Class TransferEPA_Form
     Inherits Form

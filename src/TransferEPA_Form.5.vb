@@ -7,6 +7,7 @@ Imports Microsoft.VisualBasic.Information
 
 Imports System.IO
 Imports Microsoft.VisualBasic.FileIO
+Imports CodeBase.EPANetFile
 
 Partial Friend Class TransferEPA_Form
     Inherits System.Windows.Forms.Form

@@ -4,6 +4,7 @@ Imports DevExpress.XtraCharts
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraCharts.Wizard
 Imports C1.Win.C1Ribbon
+Imports CodeBase.EPANetFile
 
 Partial Friend Class TransferEPA_Form
     Inherits System.Windows.Forms.Form

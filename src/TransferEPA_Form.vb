@@ -60,7 +60,7 @@ Partial Friend Class TransferEPA_Form
         'BTN_Export
         '
         Me.BTN_Export.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_Export.Image = My.Resources.Resources.renvevia16_load2
+        Me.BTN_Export.Image = My.Resources.Resources.aft16_load2
         Me.BTN_Export.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Export.Location = New System.Drawing.Point(25, 81)
         Me.BTN_Export.Name = "BTN_Export"
@@ -98,7 +98,7 @@ Partial Friend Class TransferEPA_Form
         'btn_Cancel
         '
         Me.btn_Cancel.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.btn_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.btn_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.btn_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_Cancel.Location = New System.Drawing.Point(99, 81)
         Me.btn_Cancel.Name = "btn_Cancel"
@@ -110,7 +110,7 @@ Partial Friend Class TransferEPA_Form
         'btn_Help
         '
         Me.btn_Help.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.btn_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.btn_Help.Image = My.Resources.Resources.aft16_Help
         Me.btn_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_Help.Location = New System.Drawing.Point(301, 80)
         Me.btn_Help.Name = "btn_Help"

@@ -3,7 +3,7 @@ Option Explicit On
 
 
 Imports GoObjects
-Imports ComponentData
+Imports CodeBase.ComponentData
 Imports System.IO
 Imports CodeBase.General_Functions
 Imports EGIS.ShapeFileLib

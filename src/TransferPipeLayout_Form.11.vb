@@ -242,7 +242,7 @@ Partial Friend Class TransferPipeLayout_Form
         CheckSelections()
     End Sub
 
-    Private Sub AftButtonSplit1_Click(sender As Object, e As EventArgs) Handles AftButtonSplit1.Click
+    Private Sub AftButtonSplit1_Click(sender As Object, e As EventArgs) Handles RenveviaButtonSplit1.Click
         For i As Integer = 1 To grdPCFObjects.Rows - 1
             grdPCFObjects.Cell(CellPropertySettings.flexcpChecked, i, 0) = CellCheckedSettings.flexChecked
         Next

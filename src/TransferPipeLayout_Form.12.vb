@@ -407,7 +407,7 @@ SKIP:
         ' The warning shows if any object carries a material other than blank or "(User
         ' Specified)".
         For Each tmpObj In PCFObjs
-            If tmpObj.PipeAFTMaterial <> "" AndAlso tmpObj.PipeAFTMaterial <> "(User Specified)" Then
+            If tmpObj.PipeRENVEVIAMaterial <> "" AndAlso tmpObj.PipeRENVEVIAMaterial <> "(User Specified)" Then
                 ExistingPipeSpec = True
                 Exit For
             End If
@@ -492,14 +492,14 @@ SKIP:
 
         ' The list must be loaded before the stored type is looked up. An unmatched type falls
         ' back to the first entry, and the units below do the same.
-        CMB_FrictionType.SelectedIndex = CMB_FrictionType.AFTListGetIndex(CInt(PCFObjs.PipingSpecs(CType(CMB_PipeSpec.SelectedItem, String)).RoughnessType))
-        If CMB_FrictionType.AFTListSelectedNameText = "" Then CMB_FrictionType.SelectedIndex = 0
+        CMB_FrictionType.SelectedIndex = CMB_FrictionType.RENVEVIAListGetIndex(CInt(PCFObjs.PipingSpecs(CType(CMB_PipeSpec.SelectedItem, String)).RoughnessType))
+        If CMB_FrictionType.RENVEVIAListSelectedNameText = "" Then CMB_FrictionType.SelectedIndex = 0
 
         Units_Mod.Load_Diameter_Units(CMB_FrictionUnits)
 
 
         Change_ComboBox_ListIndex(CMB_FrictionUnits, PCFObjs.PipingSpecs(CType(CMB_PipeSpec.SelectedItem, String)).RoughnessUnits, False, False, False)
-        If CMB_FrictionUnits.AFTListSelectedNameText = "" Then CMB_FrictionUnits.SelectedIndex = 0
+        If CMB_FrictionUnits.RENVEVIAListSelectedNameText = "" Then CMB_FrictionUnits.SelectedIndex = 0
 
         PipeSpecFormLoading = False
     End Sub
@@ -521,7 +521,7 @@ SKIP:
         If CMB_FrictionType.SelectedItem Is Nothing Then
             item = 0
         Else
-            item = CMB_FrictionType.AFTListSelectedValue
+            item = CMB_FrictionType.RENVEVIAListSelectedValue
         End If
 
         CMB_FrictionUnits.BindStart()

@@ -33,7 +33,6 @@ Partial Class TransferPipeLayout_Form
     Public WithEvents btnSelectNone As System.Windows.Forms.Button
     Public WithEvents btnSelectInvert As System.Windows.Forms.Button
     Friend WithEvents frm_options As System.Windows.Forms.Panel
-    Friend WithEvents AftButtonSplit1 As AFTButtonSplit
     Friend WithEvents cmSelect As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents txtMaxPipe As System.Windows.Forms.TextBox
     Friend WithEvents txtMinPipe As System.Windows.Forms.TextBox

@@ -16,6 +16,13 @@ Partial Friend Class TransferPipeLayout_Form
     Dim _FormUsage As FormUsageEnum = FormUsageEnum.FormUsageENumPCF
 
 
+    ''' <summary>
+    ''' ReadOnly auto-properties can only be assigned in a constructor or initializer, so the usage
+    ''' mode and both imported files are fixed for the life of the form.
+    ''' </summary>
+    ''' <summary>
+    ''' Load branches on this value, so it must be set before the form is shown.
+    ''' </summary>
     Public Property FormUsage() As FormUsageEnum
         Get
             Return _FormUsage

@@ -5,14 +5,10 @@ Imports DevExpress.XtraLayout.Utils
 Imports DevExpress.XtraTreeList
 Imports C1.Win.C1FlexGrid
 
-Partial Public Class TransferPipeLayout_Form
+Partial Friend Class TransferPipeLayout_Form
     Inherits System.Windows.Forms.Form
 
-    Public Property FormUsage As TransferPipeLayout_Form.FormUsageEnum
-
     Friend Property CNF As CaesarNeutralFile
-
-    Friend Property EPA As EPANetFile
 
     ''' <summary>
     ''' Runs on every close of this dialog, whether by the user or by code. It never sets e.Cancel,

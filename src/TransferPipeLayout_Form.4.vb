@@ -10,13 +10,6 @@ Partial Friend Class TransferPipeLayout_Form
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Load branches on this value, so it must be set before the form is shown.
-    ''' </summary>
-    Public Property FormUsage As FormUsageEnum
-
-    Friend Property EPA As EPANetFile
-
-    ''' <summary>
     ''' Allow True docks this form into the Renumber tab page and locks the rest of the main window
     ''' for the import; False undocks it and restores the other panes, tabs, toolbars and documents.
     ''' </summary>
@@ -74,11 +67,11 @@ Partial Friend Class TransferPipeLayout_Form
             ' The status bar and its parent are re-enabled after the workspace loop so that the
             ' status bar stays usable during import.
             FORMWorkspace.SBR.GetBarControl.Parent.Enabled = True
-            RENVEVIABarEnable(FORMWorkspace.SBR, True)
+            AFTBarEnable(FORMWorkspace.SBR, True)
         End If
 
-        RENVEVIABarEnable(FORMMDI.ts_Main, Not Allow)
-        RENVEVIABarEnable(FORMMDI.tsb_Common, Not Allow)
+        AFTBarEnable(FORMMDI.ts_Main, Not Allow)
+        AFTBarEnable(FORMMDI.tsb_Common, Not Allow)
 
         If Not Allow Then
 

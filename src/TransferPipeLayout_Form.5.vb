@@ -8,7 +8,7 @@ Partial Friend Class TransferPipeLayout_Form
 #End Region
 
 #Region "Controls"
-    Friend WithEvents RenveviaButtonSplit1 As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents RenveviaButtonSplit1 As CodeBase.AFTButtonSplit
 #End Region
 
 #Region "PCF File Handling"

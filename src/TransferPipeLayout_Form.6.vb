@@ -10,7 +10,6 @@ Partial Friend Class TransferPipeLayout_Form
 #End Region
 
 #Region " Yet To organize "
-    Public Property FormUsage As FormUsageEnum
     Friend Property EPA As EPANetFile
 
 

@@ -176,7 +176,7 @@ Partial Friend Class TransferPipeLayout_Form
                 PipeObj(pipeindex) = New Pipe_Cls
                 PipeObj(pipeindex).PipeIndex = MaxPipeIndex
                 ' This back-reference lets the diagram link reach its pipe object.
-                PipeObj(pipeindex).GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+                PipeObj(pipeindex).GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
 
                     FORMWorkspace.DiagramWS.AllowSelect = False
 

@@ -75,7 +75,7 @@ Partial Class TransferPipeLayout_Form
         Me.btn_CaesarProperties = New System.Windows.Forms.Button()
         Me.Panel6 = New System.Windows.Forms.Panel()
         Me.chkShowIgnored = New System.Windows.Forms.CheckBox()
-        Me.RenveviaButtonSplit1 = New CodeBase.RENVEVIAButtonSplit()
+        Me.RenveviaButtonSplit1 = New CodeBase.AFTButtonSplit()
         Me.pnlTop = New System.Windows.Forms.Panel()
         Me.lstFiles = New System.Windows.Forms.ListBox()
         Me.Panel3 = New System.Windows.Forms.Panel()
@@ -164,7 +164,7 @@ Partial Class TransferPipeLayout_Form
         'btn_Import
         '
         Me.btn_Import.Enabled = False
-        Me.btn_Import.Image = My.Resources.Resources.renvevia16_load2
+        Me.btn_Import.Image = My.Resources.Resources.aft16_load2
         Me.btn_Import.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_Import.Location = New System.Drawing.Point(10, 6)
         Me.btn_Import.Name = "btn_Import"
@@ -176,7 +176,7 @@ Partial Class TransferPipeLayout_Form
         '
         'btn_Cancel
         '
-        Me.btn_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.btn_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.btn_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_Cancel.Location = New System.Drawing.Point(78, 6)
         Me.btn_Cancel.Name = "btn_Cancel"
@@ -200,7 +200,7 @@ Partial Class TransferPipeLayout_Form
         'btn_Help
         '
         Me.btn_Help.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btn_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.btn_Help.Image = My.Resources.Resources.aft16_Help
         Me.btn_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_Help.Location = New System.Drawing.Point(359, 7)
         Me.btn_Help.Name = "btn_Help"
@@ -239,7 +239,7 @@ Partial Class TransferPipeLayout_Form
         '
         'PIC_LinkMaterialsWarning
         '
-        Me.PIC_LinkMaterialsWarning.Image = My.Resources.Resources.renvevia16_AnalysisSetup_Undefined
+        Me.PIC_LinkMaterialsWarning.Image = My.Resources.Resources.aft16_AnalysisSetup_Undefined
         Me.PIC_LinkMaterialsWarning.Location = New System.Drawing.Point(-4, 6)
         Me.PIC_LinkMaterialsWarning.Name = "PIC_LinkMaterialsWarning"
         Me.PIC_LinkMaterialsWarning.Size = New System.Drawing.Size(19, 17)
@@ -976,7 +976,7 @@ Partial Class TransferPipeLayout_Form
         Me.GRP_Objects.Expanded = True
         Me.GRP_Objects.GroupClientHeight = 270
         Me.GRP_Objects.GroupStyle = DevExpress.XtraNavBar.NavBarGroupStyle.ControlContainer
-        Me.GRP_Objects.ImageOptions.SmallImage = My.Resources.Resources.renvevia16_jctnotSelect
+        Me.GRP_Objects.ImageOptions.SmallImage = My.Resources.Resources.aft16_jctnotSelect
         Me.GRP_Objects.Name = "GRP_Objects"
         '
         'GRP_Options
@@ -1124,7 +1124,7 @@ Partial Class TransferPipeLayout_Form
         Me.RepositoryItemButtonEdit1.AppearanceReadOnly.Options.UseBackColor = True
         Me.RepositoryItemButtonEdit1.AutoHeight = False
         Me.RepositoryItemButtonEdit1.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.Simple
-        EditorButtonImageOptions1.Image = My.Resources.Resources.renvevia16_reverse
+        EditorButtonImageOptions1.Image = My.Resources.Resources.aft16_reverse
         Me.RepositoryItemButtonEdit1.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Glyph, "", -1, True, True, False, EditorButtonImageOptions1, New DevExpress.Utils.KeyShortcut(System.Windows.Forms.Keys.None), SerializableAppearanceObject1, SerializableAppearanceObject2, SerializableAppearanceObject3, SerializableAppearanceObject4, "", Nothing, Nothing, DevExpress.Utils.ToolTipAnchor.Default)})
         Me.RepositoryItemButtonEdit1.Name = "RepositoryItemButtonEdit1"
         Me.RepositoryItemButtonEdit1.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
@@ -1228,7 +1228,7 @@ Partial Class TransferPipeLayout_Form
         'BTN_CloseUpstreamDownstream
         '
         Me.BTN_CloseUpstreamDownstream.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.BTN_CloseUpstreamDownstream.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_CloseUpstreamDownstream.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_CloseUpstreamDownstream.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_CloseUpstreamDownstream.Location = New System.Drawing.Point(345, 310)
         Me.BTN_CloseUpstreamDownstream.Name = "BTN_CloseUpstreamDownstream"
@@ -1339,7 +1339,7 @@ Partial Class TransferPipeLayout_Form
         'BTN_ClosePipeSpecs
         '
         Me.BTN_ClosePipeSpecs.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.BTN_ClosePipeSpecs.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_ClosePipeSpecs.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_ClosePipeSpecs.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ClosePipeSpecs.Location = New System.Drawing.Point(345, 316)
         Me.BTN_ClosePipeSpecs.Name = "BTN_ClosePipeSpecs"

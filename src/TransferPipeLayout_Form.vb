@@ -58,13 +58,6 @@ Partial Class TransferPipeLayout_Form
     Friend WithEvents LBL_LinkMaterialsWarning As Label
 
 #Region "   Parameters"
-    ''' <summary>
-    ''' ReadOnly auto-properties can only be assigned in a constructor or initializer, so the usage
-    ''' mode and both imported files are fixed for the life of the form.
-    ''' </summary>
-    Private ReadOnly Property FormUsage As FormUsageEnum
-    Private ReadOnly Property CNF As CaesarNeutralFile
-    Private ReadOnly Property EPA As EPANetFile
 
 #Region "Graphing Parameters"
     ''' <summary>

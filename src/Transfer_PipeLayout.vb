@@ -16,7 +16,7 @@ Partial Class TransferPipeLayout_Form
     Friend WithEvents GRD_PipeSpecs As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents CMB_FrictionUnits As CodeBase.SelteVel
     Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FrictionType As CodeBase.AFTComboBox
+    Public WithEvents CMB_FrictionType As CodeBase.RENVEVIAComboBox
     Friend WithEvents CMB_PipeSpec As System.Windows.Forms.ComboBox
 
     Friend PCFObjs As PCFObjects
@@ -73,8 +73,8 @@ Partial Class TransferPipeLayout_Form
         ' Rows are listed by nominal size in ascending order.
         currList.Sort(Function(x, y) x.CompareTo(y))
 
-        CMB_FrictionType.AFTListSetSelectedItem(PCFObjs.PipingSpecs(PreviousSpecName).RoughnessType, True)
-        CMB_FrictionUnits.AFTListSetSelectedItem(PCFObjs.PipingSpecs(PreviousSpecName).RoughnessUnits, True)
+        CMB_FrictionType.RENVEVIAListSetSelectedItem(PCFObjs.PipingSpecs(PreviousSpecName).RoughnessType, True)
+        CMB_FrictionUnits.RENVEVIAListSetSelectedItem(PCFObjs.PipingSpecs(PreviousSpecName).RoughnessUnits, True)
         TXT_Friction.Text = PCFObjs.PipingSpecs(PreviousSpecName).RoughnessVal
 
         GRD_PipeSpecs.Cell(0, 0, 0) = "Nominal Size (" & PCFObjs.BoreUnits & ")"
@@ -120,7 +120,7 @@ Partial Class TransferPipeLayout_Form
         Next
 
 
-        PCFObjs.PipingSpecs(PreviousSpecName).RoughnessType = CMB_FrictionType.AFTListSelectedValue
+        PCFObjs.PipingSpecs(PreviousSpecName).RoughnessType = CMB_FrictionType.RENVEVIAListSelectedValue
         PCFObjs.PipingSpecs(PreviousSpecName).RoughnessUnits = CMB_FrictionUnits.Text.Trim
         PCFObjs.PipingSpecs(PreviousSpecName).RoughnessVal = CommonNumbers.CDouble(TXT_Friction.Text, False, False)
 

@@ -65,7 +65,7 @@ Partial Class TransferpipeMaterials
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = CType(My.Resources.Resources.renvevia16_db_cancel_2, System.Drawing.Image)
+        Me.BTN_Cancel.Image = CType(My.Resources.Resources.aft16_db_cancel_2, System.Drawing.Image)
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(647, 9)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -81,7 +81,7 @@ Partial Class TransferpipeMaterials
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = CType(My.Resources.Resources.renvevia16_check, System.Drawing.Image)
+        Me.BTN_OK.Image = CType(My.Resources.Resources.aft16_check, System.Drawing.Image)
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(542, 9)
         Me.BTN_OK.Name = "BTN_OK"

@@ -45,7 +45,7 @@ Friend Class TransferpipeMaterials
         ' cb_Material.Items.
         i = 0
         'Load the materials list into the tree's material editor.
-        For Each Item As RENVEVIAListItem In cmb_Material.RENVEVIAList
+        For Each Item As AFTListItem In cmb_Material.RENVEVIAList
             cb_Material.Items.Add(Item.Name)
             MaterialKeys.Add(Item.Name, i)
             i += 1

@@ -51,8 +51,8 @@ Friend Class TransientEvent
     Friend Sub New(ByVal UC As TransEvent_UC)
 
 
-        EventParameter = CType(UC.CMB_EventParameter.AFTListSelectedValue, eventEnum)
-        EventOperator = CType(UC.CMB_EventOperator.AFTListSelectedValue, operatorEnum)
+        EventParameter = CType(UC.CMB_EventParameter.RENVEVIAListSelectedValue, eventEnum)
+        EventOperator = CType(UC.CMB_EventOperator.RENVEVIAListSelectedValue, operatorEnum)
 
         If UC.TXT_EventValue.Visible Then
             Dim temp As Single
@@ -64,24 +64,24 @@ Friend Class TransientEvent
         End If
 
         If UC.CMB_EventValueUnits.Visible Then
-            EventValueUnits = UC.CMB_EventValueUnits.AFTListSelectedNameText
+            EventValueUnits = UC.CMB_EventValueUnits.RENVEVIAListSelectedNameText
         Else
             EventValueUnits = ""
         End If
 
         If UC.CMB_EventFirstObject.Visible Then
-            EventFirstObject = UC.CMB_EventFirstObject.AFTListSelectedValue
+            EventFirstObject = UC.CMB_EventFirstObject.RENVEVIAListSelectedValue
             ' The location is read only together with its object, so both are -1 or both come from
             ' the controls.
-            EventFirstLocation = UC.CMB_EventFirstLocation.AFTListSelectedValue
+            EventFirstLocation = UC.CMB_EventFirstLocation.RENVEVIAListSelectedValue
         Else
             EventFirstObject = -1
             EventFirstLocation = -1
         End If
 
         If UC.CMB_EventSecondObject.Visible Then
-            EventSecondObject = UC.CMB_EventSecondObject.AFTListSelectedValue
-            EventSecondLocation = UC.CMB_EventSecondLocation.AFTListSelectedValue
+            EventSecondObject = UC.CMB_EventSecondObject.RENVEVIAListSelectedValue
+            EventSecondLocation = UC.CMB_EventSecondLocation.RENVEVIAListSelectedValue
         Else
             EventSecondObject = -1
             EventSecondLocation = -1

@@ -17,8 +17,8 @@ Partial Class UndefinedObjects_UC
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents LST_UndefinedProperties As CodeBase.AFTListBox
-    Public WithEvents LST_UndefinedPipes As CodeBase.AFTListBox
+    Public WithEvents LST_UndefinedProperties As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_UndefinedPipes As CodeBase.RENVEVIAListBox
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
     'Do not modify it using the code editor.
@@ -26,9 +26,9 @@ Partial Class UndefinedObjects_UC
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(UndefinedObjects_UC))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.LST_UndefinedProperties = New CodeBase.AFTListBox()
-        Me.LST_UndefinedJcts = New CodeBase.AFTListBox()
-        Me.LST_UndefinedPipes = New CodeBase.AFTListBox()
+        Me.LST_UndefinedProperties = New CodeBase.RENVEVIAListBox()
+        Me.LST_UndefinedJcts = New CodeBase.RENVEVIAListBox()
+        Me.LST_UndefinedPipes = New CodeBase.RENVEVIAListBox()
         Me.NVB_Status = New DevExpress.XtraNavBar.NavBarControl()
         Me.GRP_UndPipes = New DevExpress.XtraNavBar.NavBarGroup()
         Me.NavBarGroupControlContainer1 = New DevExpress.XtraNavBar.NavBarGroupControlContainer()
@@ -367,7 +367,7 @@ Partial Class UndefinedObjects_UC
         Me.PerformLayout()
 
     End Sub
-    Public WithEvents LST_UndefinedJcts As CodeBase.AFTListBox
+    Public WithEvents LST_UndefinedJcts As CodeBase.RENVEVIAListBox
     Friend WithEvents NVB_Status As DevExpress.XtraNavBar.NavBarControl
     Friend WithEvents GRP_UndPipes As DevExpress.XtraNavBar.NavBarGroup
     Friend WithEvents NavBarGroupControlContainer1 As DevExpress.XtraNavBar.NavBarGroupControlContainer

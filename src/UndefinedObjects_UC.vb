@@ -76,14 +76,14 @@ Friend Class UndefinedObjects_UC
                         ' junction index, so one value tells both the kind and the slot. The
                         ' double-click, copy and save handlers all depend on this sign rule. Zero
                         ' is kept for the placeholder row.
-                        .AFTListAdd(LineString, -PipeIndex)
+                        .RENVEVIAListAdd(LineString, -PipeIndex)
                     End If
                 Next i
                 .BindEnd()
                 ' An empty list gets a single placeholder row with value 0, so handlers can tell
                 ' "nothing undefined" apart from a real row.
                 If .Items.Count = 0 Then
-                    .BindStart() : .AFTListAdd("All Pipes Are Defined", 0) : .BindEnd()
+                    .BindStart() : .RENVEVIAListAdd("All Pipes Are Defined", 0) : .BindEnd()
                     NoUndefinedPipes = True
                 End If
                 .SelectedIndex = -1
@@ -98,12 +98,12 @@ Friend Class UndefinedObjects_UC
                         If JctObj(JctIndex).Name <> JunctionTypeText(JctObj(JctIndex).JctType) Then
                             LineString &= vbTab & AddParen(JunctionTypeText(JctObj(JctIndex).JctType), False)
                         End If
-                        .AFTListAdd(LineString, JctIndex)
+                        .RENVEVIAListAdd(LineString, JctIndex)
                     End If
                 Next i
                 .BindEnd()
                 If .Items.Count = 0 Then
-                    .BindStart() : .AFTListAdd("All Junctions Are Defined", 0) : .BindEnd()
+                    .BindStart() : .RENVEVIAListAdd("All Junctions Are Defined", 0) : .BindEnd()
                     NoUndefinedJcts = True
                 End If
                 .SelectedIndex = -1
@@ -112,7 +112,7 @@ Friend Class UndefinedObjects_UC
             ' With nothing undefined anywhere, the properties group is reset to its blank caption
             ' and pipe icon. Otherwise a group with nothing undefined is collapsed.
             If NoUndefinedPipes And NoUndefinedJcts Then
-                LST_UndefinedProperties.AFTList.Clear()
+                LST_UndefinedProperties.RENVEVIAList.Clear()
                 GRP_UndProps.ImageOptions.SmallImage = Graphics.ResizeImage(My.Resources.toolboxDrawpipe,
                                         New Size(18, 18),
                                         System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic, True)
@@ -132,10 +132,10 @@ Friend Class UndefinedObjects_UC
     End Sub
 #Region "Event Handling"
     Private Sub LST_Undefined_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_UndefinedJcts.DoubleClick, LST_UndefinedPipes.DoubleClick
-        Dim TagIndex As Integer, lst As AFTListBox
+        Dim TagIndex As Integer, lst As RENVEVIAListBox
 
-        lst = CType(sender, AFTListBox)
-        TagIndex = lst.AFTListSelectedValue()
+        lst = CType(sender, RENVEVIAListBox)
+        TagIndex = lst.RENVEVIAListSelectedValue()
         If TagIndex = 0 Then : Exit Sub : End If
         ' Exactly one of the two workspace indices is left non-zero.
         If TagIndex < 0 Then
@@ -170,11 +170,11 @@ Friend Class UndefinedObjects_UC
         Dim ObjectNumber As Integer, Index As Integer
         Dim NumLines As Integer
         Dim LineString(1) As String
-        Dim lst As AFTListBox = CType(o, AFTListBox)
+        Dim lst As RENVEVIAListBox = CType(o, RENVEVIAListBox)
         ' This check comes before the LoadFlag test, so clearing a selection always empties the
         ' properties list, even during a load.
         If lst.SelectedIndex = -1 Then
-            LST_UndefinedProperties.AFTList.Clear()
+            LST_UndefinedProperties.RENVEVIAList.Clear()
             GRP_UndProps.ImageOptions.SmallImage = Graphics.ResizeImage(My.Resources.toolboxDrawpipe,
                         New Size(18, 18),
                         System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic, True)
@@ -197,7 +197,7 @@ Friend Class UndefinedObjects_UC
             LoadFlag = False
         End If
         '--
-        Index = lst.AFTListSelectedValue()
+        Index = lst.RENVEVIAListSelectedValue()
         ' The placeholder row was selected, so an empty properties list is shown.
         If Index = 0 Then
             LST_UndefinedProperties.BindStart()
@@ -250,7 +250,7 @@ Friend Class UndefinedObjects_UC
             With LST_UndefinedProperties
                 .BindStart()
                 For LineNum = 1 To NumLines
-                    .AFTListAdd(LineString(LineNum).Trim, -1)
+                    .RENVEVIAListAdd(LineString(LineNum).Trim, -1)
                 Next
                 .BindEnd()
                 .SelectedIndex = -1
@@ -281,7 +281,7 @@ Friend Class UndefinedObjects_UC
             With LST_UndefinedProperties
                 .BindStart()
                 For LineNum = 1 To NumLines
-                    .AFTListAdd(LineString(LineNum).Trim, -1)
+                    .RENVEVIAListAdd(LineString(LineNum).Trim, -1)
                 Next
                 .BindEnd()
                 .SelectedIndex = -1
@@ -355,8 +355,8 @@ Friend Class UndefinedObjects_UC
         Dim CompleteStr As New StringBuilder
         Dim FirstTime As Boolean = True
         With LST_UndefinedPipes
-            For i = 0 To .AFTList.Count - 1
-                Ind = Math.Abs(.AFTListGetValueByIndex(i))
+            For i = 0 To .RENVEVIAList.Count - 1
+                Ind = Math.Abs(.RENVEVIAListGetValueByIndex(i))
                 ' A value of 0 is the "All Pipes Are Defined" placeholder, which only appears on
                 ' its own.
                 If Ind = 0 Then : Exit For : End If ' no undefined pipes
@@ -377,8 +377,8 @@ Friend Class UndefinedObjects_UC
             Next
         End With
         With LST_UndefinedJcts
-            For i = 0 To .AFTList.Count - 1
-                Ind = .AFTListGetValueByIndex(i)
+            For i = 0 To .RENVEVIAList.Count - 1
+                Ind = .RENVEVIAListGetValueByIndex(i)
                 ' Junction values are positive, so 0 means the placeholder row.
                 If Ind <= 0 Then : Exit For : End If
                 JctIndex = Ind
@@ -457,8 +457,8 @@ Friend Class UndefinedObjects_UC
             PrintLine(i, "Undefined Objects for: " & ProjectPathName)
             PrintLine(i, "Scenario: " & ScenarioMgr.CurrentPathName)
             With LST_UndefinedPipes
-                For Ind = 0 To .AFTList.Count - 1
-                    PipeIndex = Math.Abs(.AFTListGetValueByIndex(Ind))
+                For Ind = 0 To .RENVEVIAList.Count - 1
+                    PipeIndex = Math.Abs(.RENVEVIAListGetValueByIndex(Ind))
                     If PipeIndex = 0 Then : Exit For : End If ' no undefined pipes
                     Me.FillPipePropertyDefList(PipeIndex, NumLines, LineString)
                     PrintLine(i, "")
@@ -469,8 +469,8 @@ Friend Class UndefinedObjects_UC
                 Next
             End With
             With LST_UndefinedJcts
-                For Ind = 0 To .AFTList.Count - 1
-                    JctIndex = .AFTListGetValueByIndex(Ind)
+                For Ind = 0 To .RENVEVIAList.Count - 1
+                    JctIndex = .RENVEVIAListGetValueByIndex(Ind)
                     If JctIndex <= 0 Then : Exit For : End If
                     Me.FillJctPropertyDefList(JctIndex, NumLines, LineString)
                     PrintLine(i, "")
@@ -490,7 +490,7 @@ Friend Class UndefinedObjects_UC
         End If
     End Sub
 #End Region
-    Private Sub FindObjects(ByVal lst As AFTListBox)
+    Private Sub FindObjects(ByVal lst As RENVEVIAListBox)
         If EXE_Mode Then : On Error Resume Next : End If
         Dim PipeIndex As Integer
         Dim JctIndex As Integer

@@ -38,7 +38,7 @@ Class UnitFamily_Cls
             ' Comparison ignores case, but the duplicate check above matches names exactly.
             ' Entries that sort after the new name shift up one slot. Example: A, C, D plus B
             ' moves D to 4 and C to 3, stops at A, and B goes to slot 2.
-            If CommonStrings.ToUpperRENVEVIA(mvarUnitType(Index).Name) > CommonStrings.ToUpperRENVEVIA(UnitName) Then
+            If CommonStrings.ToUpperAFT(mvarUnitType(Index).Name) > CommonStrings.ToUpperAFT(UnitName) Then
                 'copy the element one notch up
                 mvarUnitType(Index + 1) = mvarUnitType(Index)
                 mvarUnitType(Index) = Nothing

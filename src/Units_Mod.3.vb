@@ -2,8 +2,6 @@ Option Compare Text
 
 Partial Module Units_Mod
 
-	Private Const KGPD_TO_LBMPS As Double = 0.00002551646990740741
-
 	''' <summary>
 	''' Multiplying a density in lbm/ft3 by the result gives the chosen unit. For example, 1 lbm/ft3
 	''' * 16.018461 = 16.018 kg/m3.

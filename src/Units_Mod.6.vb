@@ -5,11 +5,6 @@ Option Explicit On
 Partial Module Units_Mod
 
 	''' <summary>
-	''' 1 K equals 1.8 R. Both operands are Double, so there is no integer division.
-	''' </summary>
-	Friend Const K_TO_R As Double = 9 / 5
-
-	''' <summary>
 	''' This returns a multiplier from Units to psi. Example: 2 bar * 14.50377 = 29.008 psi. An
 	''' unknown unit shows an error and returns 1, so the value passes through unscaled.
 	''' </summary>

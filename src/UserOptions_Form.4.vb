@@ -61,7 +61,7 @@ Partial Friend Class UserOptions_Form
 
                 If UCWkspGrid.CHK_ShowGrid.Checked Then
                     .ShowGrid = True
-                    .GridLineStyle = UCWkspGrid.CMB_GridStyle.AFTListSelectedValue
+                    .GridLineStyle = UCWkspGrid.CMB_GridStyle.RENVEVIAListSelectedValue
                 Else
                     .ShowGrid = False
                     ' -1 is stored as the line style while the grid is hidden.
@@ -152,7 +152,7 @@ Partial Friend Class UserOptions_Form
                 If UCWkspPipe.OPT_PipeArrow_None.Checked Then
                     .ArrowsOnPipes = 0
                 Else
-                    .ArrowsOnPipes = UCWkspPipe.CMB_PipeArrow.AFTListSelectedValue
+                    .ArrowsOnPipes = UCWkspPipe.CMB_PipeArrow.RENVEVIAListSelectedValue
                     ' Arrow values outside 100 to 500 are replaced by 150, so both 600 and 50
                     ' become 150.
                     If .ArrowsOnPipes < 100 Or .ArrowsOnPipes > 500 Then .ArrowsOnPipes = 150
@@ -174,7 +174,7 @@ Partial Friend Class UserOptions_Form
             With ComponentData.WorkspacePref
 
                 If UCWkspJcts.OPT_TransparentIcons.Checked Then .JctIconStyle = ComponentData.JctIconStyleEnum.jcticonstyleTransparent Else .JctIconStyle = ComponentData.JctIconStyleEnum.jcticonstyleClassic
-                .JunctionIconSize = UCWkspJcts.CMB_IconSize.AFTListSelectedValue
+                .JunctionIconSize = UCWkspJcts.CMB_IconSize.RENVEVIAListSelectedValue
 
                 If UCWkspJcts.OPT_JctLabLoc_Top.Checked Then
                     .JctLabelLoc = 0
@@ -208,8 +208,8 @@ Partial Friend Class UserOptions_Form
         'Workspace labels
         If Not UCWkspLabels Is Nothing Then
             With ComponentData.WorkspacePref
-                .AutoIncPipeLabel = UCWkspLabels.CMB_PipeAutoInc.AFTListSelectedValue
-                .AutoIncJctLabel = UCWkspLabels.CMB_JctAutoInc.AFTListSelectedValue
+                .AutoIncPipeLabel = UCWkspLabels.CMB_PipeAutoInc.RENVEVIAListSelectedValue
+                .AutoIncJctLabel = UCWkspLabels.CMB_JctAutoInc.RENVEVIAListSelectedValue
 
                 'added next line 4/23/08
                 .UseShiftForLabelDrags = UCWkspLabels.OPT_LabelDrag_ShiftOnly.Checked
@@ -264,7 +264,7 @@ Partial Friend Class UserOptions_Form
                     .DefaultMaterial = "None"
                 End If
 
-                .LossType = UCParamPipeJct.CMB_RoughnessType.AFTListSelectedValue
+                .LossType = UCParamPipeJct.CMB_RoughnessType.RENVEVIAListSelectedValue
 
                 ' The stored numbers do not follow the option order: Unspecified is 0, Specified
                 ' is 1 and Use Most Recent is 2. If none is checked the previous value stays.
@@ -359,12 +359,12 @@ Partial Friend Class UserOptions_Form
             With ComponentData.GeneralPref
 
                 'default locations
-                .NumDefaultFolders = UCFileLocation.LST_DefaultFileLocations.AFTList.Count
+                .NumDefaultFolders = UCFileLocation.LST_DefaultFileLocations.RENVEVIAList.Count
                 ' With nothing selected, a list of exactly one entry supplies the default folder.
                 ' An empty list or several entries give "None".
                 If UCFileLocation.LST_DefaultFileLocations.SelectedIndex < 0 Then
-                    If UCFileLocation.LST_DefaultFileLocations.AFTList.Count = 1 Then 'use the default if none is selected
-                        .DefaultFolder = UCFileLocation.LST_DefaultFileLocations.AFTList.Item(0).Name
+                    If UCFileLocation.LST_DefaultFileLocations.RENVEVIAList.Count = 1 Then 'use the default if none is selected
+                        .DefaultFolder = UCFileLocation.LST_DefaultFileLocations.RENVEVIAList.Item(0).Name
                     Else
                         .DefaultFolder = "None" 'leave no default folder if none is selected
                     End If
@@ -391,12 +391,12 @@ Partial Friend Class UserOptions_Form
                     ' 0 to 2. An empty list stores Nothing.
                     ReDim .DefaultFolders(.NumDefaultFolders)
                     For i = 1 To .NumDefaultFolders
-                        .DefaultFolders(i) = UCFileLocation.LST_DefaultFileLocations.AFTList(i - 1).Name
+                        .DefaultFolders(i) = UCFileLocation.LST_DefaultFileLocations.RENVEVIAList(i - 1).Name
                     Next
                 End If
 
                 'Databases
-                .NumDatabaseLocations = UCFileLocation.LST_DatabaseLocations.AFTList.Count
+                .NumDatabaseLocations = UCFileLocation.LST_DatabaseLocations.RENVEVIAList.Count
                 ' With no database locations the array is Nothing and the loop below does not run,
                 ' because its upper bound is 0.
                 If .NumDatabaseLocations > 0 Then
@@ -405,18 +405,18 @@ Partial Friend Class UserOptions_Form
                     .DatabaseLocations = Nothing
                 End If
                 For i = 1 To .NumDatabaseLocations
-                    .DatabaseLocations(i) = UCFileLocation.LST_DatabaseLocations.AFTList(i - 1).Name
+                    .DatabaseLocations(i) = UCFileLocation.LST_DatabaseLocations.RENVEVIAList(i - 1).Name
                 Next
 
                 'AutoBackup folders
-                .NumConfigFileLocations = UCFileLocation.LST_ConfigFileBackupLocations.AFTList.Count
+                .NumConfigFileLocations = UCFileLocation.LST_ConfigFileBackupLocations.RENVEVIAList.Count
                 If .NumConfigFileLocations > 0 Then
                     ReDim .ConfigFileLocations(.NumConfigFileLocations)
                 Else
                     .ConfigFileLocations = Nothing
                 End If
                 For i = 1 To .NumConfigFileLocations
-                    .ConfigFileLocations(i) = UCFileLocation.LST_ConfigFileBackupLocations.AFTList(i - 1).Name
+                    .ConfigFileLocations(i) = UCFileLocation.LST_ConfigFileBackupLocations.RENVEVIAList(i - 1).Name
                 Next
 
             End With
@@ -531,7 +531,7 @@ Partial Friend Class UserOptions_Form
                     ComponentData.SizingPrefs.SizingColors(GlobalDeclarations.sizingColorsEnum.sizingColorNotInGroup) = UCSizingPrefs.SelectedColors(4)
                 End With
 
-                ComponentData.SizingPrefs.SNPOrientation = UCSizingPrefs.CMB_SNaP_Pos.AFTListSelectedValue
+                ComponentData.SizingPrefs.SNPOrientation = UCSizingPrefs.CMB_SNaP_Pos.RENVEVIAListSelectedValue
                 ComponentData.SizingPrefs.ShowCandSetContDiscCol = UCSizingPrefs.CHK_CandSetContinuityCol.Checked
             End If
         End If

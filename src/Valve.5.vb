@@ -198,12 +198,12 @@ Partial Friend Class Valve
         JctTypeMDParamIsSelected = MDParamIndex(iMDParam) > 0
     End Function
 
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
         With LocalList
             ' The list box is 0-based while mvarMDParameters is 1-based. Each item's Value is
             ' looked up, not its position.
-            For I As Integer = 0 To .AFTList.Count - 1
-                .SetItemChecked(I, JctTypeMDParamIsSelected(LocalList.AFTList.Item(I).Value))
+            For I As Integer = 0 To .RENVEVIAList.Count - 1
+                .SetItemChecked(I, JctTypeMDParamIsSelected(LocalList.RENVEVIAList.Item(I).Value))
             Next I
         End With
     End Sub

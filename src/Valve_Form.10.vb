@@ -213,7 +213,7 @@ Partial Friend Class Valve_Form
             TAB_Sizing.TabVisible = False
         End If
 
-        Call SetTabStopsInAFTListBox(LST_CostsInfo, {50})
+        Call SetTabStopsInRENVEVIAListBox(LST_CostsInfo, {50})
 
         ' A ComplexityLevel of 100 or more hides the sizing tab even when the branch above left it
         ' visible, because this block runs afterwards.

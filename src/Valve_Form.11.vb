@@ -177,7 +177,7 @@ Partial Friend Class Valve_Form
                             ' The generic valve is looked up by AddLossIndex after
                             ' SetValveHandbookPrimaryType has run. A value not found gives a
                             ' SelectedIndex below zero, which the block below handles.
-                            CMB_GenericValves.SelectedIndex = CMB_GenericValves.AFTListGetIndex(.AddLossIndex)
+                            CMB_GenericValves.SelectedIndex = CMB_GenericValves.RENVEVIAListGetIndex(.AddLossIndex)
 
                             'If Not we've loaded an item from the combo box, then this is some custom value loaded on another junction type.
                             If CMB_GenericValves.SelectedIndex < 0 Then
@@ -192,7 +192,7 @@ Partial Friend Class Valve_Form
                                     TXT_Loss.Text = ToSTR(.LossValueUser)
                                 Else
                                     'Otherwise, no custom value has been pre-loaded. Just select the first spot in the list and load using the typical HB method.
-                                    If CMB_GenericValves.AFTList.Count > 0 Then
+                                    If CMB_GenericValves.RENVEVIAList.Count > 0 Then
                                         CMB_GenericValves.SelectedIndex = 0
                                     End If
                                 End If
@@ -202,16 +202,16 @@ Partial Friend Class Valve_Form
                             Dim unitsIndex As Integer
                             'Load the units for this option as done in the default handbook option
                             If Not .EquivLengthUnits = "None" Then
-                                unitsIndex = CMB_LengthUnits.AFTListGetIndex(.EquivLengthUnits)
+                                unitsIndex = CMB_LengthUnits.RENVEVIAListGetIndex(.EquivLengthUnits)
                                 CMB_LengthUnits.SelectedIndex = unitsIndex
                                 LBL_AdjustedLengthUnits.Text = CMB_LengthUnits.Text
                             Else
-                                unitsIndex = CMB_LengthUnits.AFTListGetIndex("feet")
+                                unitsIndex = CMB_LengthUnits.RENVEVIAListGetIndex("feet")
                                 CMB_LengthUnits.SelectedIndex = unitsIndex
                                 LBL_AdjustedLengthUnits.Text = CMB_LengthUnits.Text
                             End If
                             OPT_ValveSource_EquivLength.Checked = True
-                            CMB_AltLoss.SelectedIndex = CMB_AltLoss.AFTListGetIndex(.EquivLengthLossType)
+                            CMB_AltLoss.SelectedIndex = CMB_AltLoss.RENVEVIAListGetIndex(.EquivLengthLossType)
                             If (.EquivLengthLossType = VLT_USER_RESISTCURVE) Then
                                 ' A negative stored length leaves the box blank, since it was
                                 ' cleared above.
@@ -225,7 +225,7 @@ Partial Friend Class Valve_Form
 
                         Case VLT_HB_DARBY3K
                             OPT_ValveSource_Darby3K.Checked = True
-                            CMB_AltLoss.SelectedIndex = CMB_AltLoss.AFTListGetIndex(.Darby3KLossType)
+                            CMB_AltLoss.SelectedIndex = CMB_AltLoss.RENVEVIAListGetIndex(.Darby3KLossType)
                             ' 11 is the Darby3K subtype that the first Select maps to the User
                             ' source. The three Darby values are shown only for that subtype.
                             If (.Darby3KLossType = 11) Then
@@ -254,7 +254,7 @@ Partial Friend Class Valve_Form
                             End If
                             ' Must follow Load_Area_Units. Otherwise RedPortUnits is looked up in
                             ' the diameter list and may not be found.
-                            CMB_RedPortUnits.SelectedIndex = CMB_RedPortUnits.AFTListGetIndex(.RedPortUnits)
+                            CMB_RedPortUnits.SelectedIndex = CMB_RedPortUnits.RENVEVIAListGetIndex(.RedPortUnits)
                             TXT_PortDia.Text = .PortDia
                             ' Angles load only while the inlet angle box is enabled. The outlet
                             ' angle is shown only when the two angles differ.
@@ -346,7 +346,7 @@ Partial Friend Class Valve_Form
                             ' Forces the user Darby subtype so the combo and the three values
                             ' below always load in this branch.
                             .Darby3KLossType = 11 'Maintain status quo.
-                            CMB_AltLoss.SelectedIndex = CMB_AltLoss.AFTListGetIndex(.Darby3KLossType)
+                            CMB_AltLoss.SelectedIndex = CMB_AltLoss.RENVEVIAListGetIndex(.Darby3KLossType)
                             If (.Darby3KLossType = 11) Then
                                 If (.LossValueUser >= 0) Then TXT_Loss.Text = ToSTR(.LossValueUser)
                                 If (.LossValueUser2 >= 0) Then
@@ -362,18 +362,18 @@ Partial Friend Class Valve_Form
                         Case VLT_HB_EQUIVLEVGTH
                             'Bug 835 - load the units for this option as done in the default handbook option
                             If Not .EquivLengthUnits = "None" Then
-                                ComboIndex = CMB_LengthUnits.AFTListGetIndex(.EquivLengthUnits)
+                                ComboIndex = CMB_LengthUnits.RENVEVIAListGetIndex(.EquivLengthUnits)
                                 CMB_LengthUnits.SelectedIndex = ComboIndex
                                 LBL_AdjustedLengthUnits.Text = CMB_LengthUnits.Text
                             Else
-                                ComboIndex = CMB_LengthUnits.AFTListGetIndex("feet")
+                                ComboIndex = CMB_LengthUnits.RENVEVIAListGetIndex("feet")
                                 CMB_LengthUnits.SelectedIndex = ComboIndex
                                 LBL_AdjustedLengthUnits.Text = CMB_LengthUnits.Text
                             End If
                             ' Forces the user resistance-curve subtype so the length values below
                             ' always load in this branch.
                             .EquivLengthLossType = VLT_USER_RESISTCURVE
-                            CMB_AltLoss.SelectedIndex = CMB_AltLoss.AFTListGetIndex(.EquivLengthLossType)
+                            CMB_AltLoss.SelectedIndex = CMB_AltLoss.RENVEVIAListGetIndex(.EquivLengthLossType)
                             If (.EquivLengthLossType = VLT_USER_RESISTCURVE) Then
                                 If (.LossValueUser >= 0) Then TXT_LengthVal.Text = ToSTR(.LossValueUser)
                                 If (.LossValueUser2 >= 0) Then
@@ -389,7 +389,7 @@ Partial Friend Class Valve_Form
                     Else
                         .ValveSource = valveSourceEnum.valveSourceHandbook
                     End If
-                    CMB_AltLoss.SelectedIndex = CMB_AltLoss.AFTListGetIndex(.Darby3KLossType)
+                    CMB_AltLoss.SelectedIndex = CMB_AltLoss.RENVEVIAListGetIndex(.Darby3KLossType)
                     If (.Darby3KLossType = 11) Then
                         If (.LossValueUser >= 0) Then TXT_Loss.Text = ToSTR(.LossValueUser)
                         If (.LossValueUser2 >= 0) Then
@@ -410,16 +410,16 @@ Partial Friend Class Valve_Form
                     End If
                     'Bug 835 - load the units for this option as done in the default Handbook option
                     If Not .EquivLengthUnits = "None" Then
-                        ComboIndex = CMB_LengthUnits.AFTListGetIndex(.EquivLengthUnits)
+                        ComboIndex = CMB_LengthUnits.RENVEVIAListGetIndex(.EquivLengthUnits)
                         CMB_LengthUnits.SelectedIndex = ComboIndex
                         LBL_AdjustedLengthUnits.Text = CMB_LengthUnits.Text
                     Else
-                        ComboIndex = CMB_LengthUnits.AFTListGetIndex("feet")
+                        ComboIndex = CMB_LengthUnits.RENVEVIAListGetIndex("feet")
                         CMB_LengthUnits.SelectedIndex = ComboIndex
                         LBL_AdjustedLengthUnits.Text = CMB_LengthUnits.Text
                     End If
 
-                    CMB_AltLoss.SelectedIndex = CMB_AltLoss.AFTListGetIndex(.EquivLengthLossType)
+                    CMB_AltLoss.SelectedIndex = CMB_AltLoss.RENVEVIAListGetIndex(.EquivLengthLossType)
                     If (.EquivLengthLossType = VLT_USER_RESISTCURVE) Then
                         If (.LossValueUser >= 0) Then TXT_LengthVal.Text = ToSTR(.LossValueUser)
                         If (.LossValueUser2 >= 0) Then
@@ -487,7 +487,7 @@ Partial Friend Class Valve_Form
                         Load_Area_Units(CMB_RedPortUnits)
                         LBL_PortDia.Text = "Port Area (a1)"
                     End If
-                    CMB_RedPortUnits.SelectedIndex = CMB_RedPortUnits.AFTListGetIndex(.RedPortUnits)
+                    CMB_RedPortUnits.SelectedIndex = CMB_RedPortUnits.RENVEVIAListGetIndex(.RedPortUnits)
                     TXT_PortDia.Text = .PortDia
                     If TXT_InletAngle.Enabled Then
                         TXT_InletAngle.Text = .InletAngle
@@ -585,7 +585,7 @@ Partial Friend Class Valve_Form
             End With
 
             'Show/Load Valve Base Area solver.
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
 
             ' A BaseAreaType of 0 or 1 skips the user base area. For 2 and above, the value is
             ' shown only when its units are found, and ProcessPipeValve runs only when units
@@ -788,14 +788,14 @@ Partial Friend Class Valve_Form
                         If Not (.AbsoluteTime < eTransientxSource.JunctionEvent_1) Then
                             Call LoadEventsinCombo(CMB_EventParameter_FirstEvent)
                             If Not .EventParameter(i) < 0 Then
-                                ComboIndex = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(i))
+                                ComboIndex = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(i))
                                 If Not ComboIndex < 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = ComboIndex
                                 ' For a multi-condition event the operator holds the condition
                                 ' number, so an operator of 7 selects condition "M007".
                                 If ComboIndex = transEvent.user_mulcon Then
                                     CType(FRM_EventTab_FirstEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(i), "000")
                                 End If
-                                ComboIndex = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(i))
+                                ComboIndex = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(i))
                                 EventParameterType = .EventParameter(i)
                                 ' Time and fluid parameters keep their operator even when it is 2.
                                 ' Any other parameter with operator 2 or an unlisted operator is
@@ -815,13 +815,13 @@ Partial Friend Class Valve_Form
 
                                 'Load the event vessel and object selection;
                                 'these options should be inactive if the 'time' option has been selected.
-                                ComboIndex = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(i))
+                                ComboIndex = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(i))
                                 If Not ComboIndex < 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = ComboIndex
-                                ComboIndex = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(i))
+                                ComboIndex = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(i))
                                 If Not ComboIndex < 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = ComboIndex
-                                ComboIndex = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(i))
+                                ComboIndex = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(i))
                                 If Not ComboIndex < 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = ComboIndex
-                                ComboIndex = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(i))
+                                ComboIndex = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(i))
                                 If Not ComboIndex < 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = ComboIndex
                             End If
                         End If
@@ -830,12 +830,12 @@ Partial Friend Class Valve_Form
                         If Not (.AbsoluteTime < eTransientxSource.JunctionEvent_2) Then
                             Call LoadEventsinCombo(CMB_EventParameter_SecondEvent)
                             If Not .EventParameter(i) < 0 Then
-                                ComboIndex = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(i))
+                                ComboIndex = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(i))
                                 If Not ComboIndex < 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = ComboIndex
                                 If ComboIndex = transEvent.user_mulcon Then
                                     CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(i), "000")
                                 End If
-                                ComboIndex = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(i))
+                                ComboIndex = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(i))
                                 EventParameterType = .EventParameter(i)
                                 If Not (EventParameterType = transEvent.time_) And Not (EventParameterType = transEvent.fld_) And Not (EventParameterType = transEvent.fld_fd) _
                                     And (.EventOperator(i) = 2 Or ComboIndex = -1) Then 'This can happen if an event with multi conditions was loaded as the operator will be undefined.
@@ -852,13 +852,13 @@ Partial Friend Class Valve_Form
 
                                 'Load the event vessel and object selection;
                                 'these options should be inactive if the 'time' option has been selected.
-                                ComboIndex = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(i))
+                                ComboIndex = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(i))
                                 If Not ComboIndex < 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = ComboIndex
-                                ComboIndex = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(i))
+                                ComboIndex = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(i))
                                 If Not ComboIndex < 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = ComboIndex
-                                ComboIndex = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(i))
+                                ComboIndex = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(i))
                                 If Not ComboIndex < 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = ComboIndex
-                                ComboIndex = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(i))
+                                ComboIndex = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(i))
                                 If Not ComboIndex < 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = ComboIndex
                             End If
                         End If
@@ -876,9 +876,9 @@ Partial Friend Class Valve_Form
                     If Index >= 0 Then LST_Constraints.SetItemChecked(Index, True)
                 Next i
 
-                BTN_SelectConstraint_All.Enabled = LST_Constraints.AFTList.Count > 0
-                BTN_SelectConstraint_None.Enabled = LST_Constraints.AFTList.Count > 0
-                BTN_SelectConstraint_Invert.Enabled = LST_Constraints.AFTList.Count > 0
+                BTN_SelectConstraint_All.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+                BTN_SelectConstraint_None.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+                BTN_SelectConstraint_Invert.Enabled = LST_Constraints.RENVEVIAList.Count > 0
             End If
             Call ClearOptions(FRM_Sizing)
             ' A flag of 3 without automated sizing falls back to the cost-report-only option.

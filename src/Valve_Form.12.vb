@@ -83,14 +83,14 @@ Partial Friend Class Valve_Form
 			ValveTypesLoadFlag = True	'flag to prevent the index_changed events to fire while loading
 			.BindStart()
 			For i As Integer = 0 To GenericValveDict.Keys.Count - 1
-				.AFTListAdd(GenericValveDict.Keys(i), i)
+				.RENVEVIAListAdd(GenericValveDict.Keys(i), i)
 			Next
 			.BindEnd()
 			ValveTypesLoadFlag = False
 
 			' Only picks the first type when nothing is selected yet, so an existing selection
 			' survives a reload.
-			If .AFTList.Count > 0 And .SelectedIndex < 0 Then .SelectedIndex = 0
+			If .RENVEVIAList.Count > 0 And .SelectedIndex < 0 Then .SelectedIndex = 0
 		End With
 
 	End Sub
@@ -104,12 +104,12 @@ Partial Friend Class Valve_Form
 		With CMB_GenericValves
 			.Enabled = True
 			.BindStart()
-			For iCntr = 0 To GenericValveDict(CMB_ValveSubtype.AFTListSelectedNameText).Count - 1
-				.AFTListAdd(GenericValveDict(CMB_ValveSubtype.AFTListSelectedNameText).Item(iCntr).Item1, GenericValveDict(CMB_ValveSubtype.AFTListSelectedNameText).Item(iCntr).Item2)
+			For iCntr = 0 To GenericValveDict(CMB_ValveSubtype.RENVEVIAListSelectedNameText).Count - 1
+				.RENVEVIAListAdd(GenericValveDict(CMB_ValveSubtype.RENVEVIAListSelectedNameText).Item(iCntr).Item1, GenericValveDict(CMB_ValveSubtype.RENVEVIAListSelectedNameText).Item(iCntr).Item2)
 			Next
 
 			.BindEnd()
-			If .AFTList.Count > 0 And .SelectedIndex < 0 Then .SelectedIndex = 0
+			If .RENVEVIAList.Count > 0 And .SelectedIndex < 0 Then .SelectedIndex = 0
 		End With
 
 	End Sub
@@ -161,7 +161,7 @@ Partial Friend Class Valve_Form
 		If itemp > 0 Then
 			' The parent entry goes at the top, and SelectedIndex -1 keeps it from being
 			' preselected.
-			CMB_SameAs.AFTListInsert(0, "Parent Junction Data", itemp)
+			CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", itemp)
 			CMB_SameAs.SelectedIndex = -1
 		End If
 
@@ -226,9 +226,9 @@ Partial Friend Class Valve_Form
 
 		' A missing selection or a value of 0 leaves TXT_Loss unchanged.
 		If CMB_GenericValves.SelectedIndex = -1 Then Return
-		If CMB_GenericValves.AFTListSelectedValue() = 0 Then Return
+		If CMB_GenericValves.RENVEVIAListSelectedValue() = 0 Then Return
 
-		iValveId = CMB_GenericValves.AFTListSelectedValue
+		iValveId = CMB_GenericValves.RENVEVIAListSelectedValue
 		If LNomArea <= 0 And ComponentData.AddLossMgr.AddLossItem(iValveId).Source = FittingLossItem.addlossSourceEnum.addlossSourceCrane And OPT_ValveSource_Handbook.Checked Then
 		End If
 

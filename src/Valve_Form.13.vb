@@ -53,11 +53,11 @@ Partial Friend Class Valve_Form
             ''Set connected pipe info
 
             'Only set upstream and downstream pipe info if a pipe is connected to the upstream or downstream port
-            If LBL_ConnectedPipe_Upstream.Text = "None" And GRP_ExitValve.RENVEVIACheckBox.CheckState = CheckState.Checked Then
+            If LBL_ConnectedPipe_Upstream.Text = "None" And GRP_ExitValve.AFTCheckBox.CheckState = CheckState.Checked Then
                 'Don't set connected pipes if no pipe upstream
-            ElseIf LBL_ConnectedPipe_Upstream.Text = "None" Or LBL_ConnectedPipe_Downstream.Text = "None" And GRP_ExitValve.RENVEVIACheckBox.CheckState = CheckState.Unchecked Then
+            ElseIf LBL_ConnectedPipe_Upstream.Text = "None" Or LBL_ConnectedPipe_Downstream.Text = "None" And GRP_ExitValve.AFTCheckBox.CheckState = CheckState.Unchecked Then
                 'Exit Valve - Don't set connected pipes if both pipes nor connected pipe downstream
-            ElseIf GRP_ExitValve.RENVEVIACheckBox.CheckState = CheckState.Checked Then
+            ElseIf GRP_ExitValve.AFTCheckBox.CheckState = CheckState.Checked Then
                 ' Connected pipes are set only when the exit-valve box is checked and an
                 ' upstream pipe is shown. In every other case they are left as they were.
                 FormJctObj.SetConnectedPipes(True, False)
@@ -254,7 +254,7 @@ Partial Friend Class Valve_Form
 
             '------------------------------------------------------
             'Outlet
-            If GRP_ExitValve.RENVEVIACheckBox.CheckState = 1 Then
+            If GRP_ExitValve.AFTCheckBox.CheckState = 1 Then
                 ' Exit valve: ExitType -1 and BackPressureType 1. An empty field leaves the
                 ' stored pressure or temperature value as it was and sets only its units to
                 ' None.
@@ -450,7 +450,7 @@ Partial Friend Class Valve_Form
         With FormJctObj
             ' The alerts are rebuilt from the checked list, so an unchecked item is removed.
             .ClearAllDesignAlerts()
-            Dim item As RENVEVIAListItem
+            Dim item As AFTListItem
             For Each item In LST_DesignAlerts.CheckedItems
                 .AddDesignAlert(item.Value, 2, ComponentData.objtypesEnum.objtypeJct)
             Next

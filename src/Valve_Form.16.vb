@@ -28,7 +28,7 @@ Partial Friend Class Valve_Form
         Dim BaseAreaType As GlobalDeclarations.BaseAreaTypeEnum
 
         On Error GoTo ErrHandler
-        BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
+        BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue
         Select Case BaseAreaType
             Case GlobalDeclarations.BaseAreaTypeEnum.baseareaUpstream, GlobalDeclarations.BaseAreaTypeEnum.baseareaUpstreamReduced
                 ' Option Compare Text makes this "None" test case-insensitive. "None" means no
@@ -108,14 +108,14 @@ ErrHandler:
             ' A SelectedIndex of -1, such as while the combo is being cleared or refilled, loads
             ' no event fields.
             If .SelectedIndex >= 0 Then
-                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.AFTListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
+                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
             End If
         End With
     End Sub
     Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
         With CMB_EventParameter_SecondEvent
             If .SelectedIndex >= 0 Then
-                LoadFieldsforEvent(CMB_EventParameter_SecondEvent.AFTListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
+                LoadFieldsforEvent(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
             End If
         End With
     End Sub
@@ -250,7 +250,7 @@ ErrHandler:
         ' does any work.
         If OPT_ValveSource_Handbook.Checked = False Then Exit Sub
 
-        CMB_AltLoss.AFTList.Clear()
+        CMB_AltLoss.RENVEVIAList.Clear()
         CMB_AltLoss.Enabled = False
 
         ' Generic valve info is read before the valve type and generic valve lists are loaded from

@@ -207,7 +207,7 @@ Partial Friend Class Valve_Form
         If EXE_Mode Then On Error Resume Next
         ' When checked, the exit valve group expands to 85 so the back pressure and temperature
         ' rows are visible. When unchecked, it collapses to 26.
-        If GRP_ExitValve.RENVEVIACheckBox.CheckState = CheckState.Checked Then
+        If GRP_ExitValve.AFTCheckBox.CheckState = CheckState.Checked Then
             GRP_ExitValve.Height = 85
             ' Unit lists are loaded only when the exit valve is switched on. Switching it off
             ' clears the text and disables the combos.
@@ -246,7 +246,7 @@ Partial Friend Class Valve_Form
         ' exit valve is checked.
         Select Case GetAppNumber(whichDLL)
             Case eRENVEVIAApp.RENVEVIA_Fathom
-                OPT_Loss_ResistanceCurve.Enabled = Not GRP_ExitValve.RENVEVIAChecked
+                OPT_Loss_ResistanceCurve.Enabled = Not GRP_ExitValve.AFTChecked
         End Select
 
         With TXT_BackPressure

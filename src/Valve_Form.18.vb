@@ -107,7 +107,7 @@ Partial Class Valve_Form
         ' The item's Value is an alert set ID, not the manager index, so it is converted first.
         ' ItemCheck fires before the check state changes, which is why NewValue is read instead of
         ' the list.
-        Dim alert_setID As Integer = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        Dim alert_setID As Integer = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         Dim alertIndex As Integer
         Dim DesignAlertChecked As Boolean = CBool(e.NewValue)
         alertIndex = DesignAlertMgr.GetDAIndexFromSetID(alert_setID)

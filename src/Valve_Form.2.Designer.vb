@@ -1,30 +1,30 @@
 Partial Class Valve_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As AFTTabPage
-    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
+    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
     Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
-    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_SecondEvent As AFTTabPage
-    Public WithEvents TAB_Event As AFTTab
+    Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
+    Public WithEvents TAB_Event As RENVEVIATab
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
@@ -32,16 +32,16 @@ Partial Class Valve_Form
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_FirstTransient As AFTTabPage
+    Public WithEvents TAB_TransientData_FirstTransient As RENVEVIATabPage
     Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_SecondTransient As AFTTabPage
-    Public WithEvents TAB_TransientData As AFTTab
+    Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
+    Public WithEvents TAB_TransientData As RENVEVIATab
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As AFTTabPage
+    Public WithEvents TAB_Transient As RENVEVIATabPage
     Public WithEvents OPT_SpecialCondition_Closed As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox

@@ -13,12 +13,11 @@ Partial Friend Class Valve_Form
 #Region "Controls Setup"
 
 #Region "Variable Declarations"
-    Friend WithEvents TAB_Characteristic_Graph As New AFT.AFTTabPage
-    Friend WithEvents TAB_Characteristic_Data As New AFT.AFTTabPage
-    Friend WithEvents TAB_TransBehavior_Graph As New AFT.AFTTabPage
+    Friend WithEvents TAB_Characteristic_Graph As New RENVEVIATabPage
+    Friend WithEvents TAB_Characteristic_Data As New RENVEVIATabPage
+    Friend WithEvents TAB_TransBehavior_Graph As New RENVEVIATabPage
 
     ' Flags
-    Private IsLoadingUnits As Boolean = False
     ''' <summary>
     ''' Stays False until the combo boxes are set up, and the list box flag below works the same
     ''' way.
@@ -77,9 +76,9 @@ Partial Friend Class Valve_Form
 
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents BTN_OK As System.Windows.Forms.Button
-    Public WithEvents CMB_SameAs As AFT.AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFT.AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
@@ -87,20 +86,20 @@ Partial Friend Class Valve_Form
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
-    Public WithEvents CMB_CustomList As AFT.AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As AFT.SelteVel
+    Public WithEvents CMB_ElevationUnits As SelteVel
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents LBL_ElevationOut As System.Windows.Forms.Label
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_IDUnits As AFT.SelteVel
+    Public WithEvents CMB_IDUnits As SelteVel
     Public WithEvents TXT_ID As System.Windows.Forms.TextBox
     Public WithEvents TXT_FD As System.Windows.Forms.TextBox
     Public WithEvents TXT_FL As System.Windows.Forms.TextBox
     Public WithEvents TXT_xt As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As AFT.SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents TXT_PctOpen As System.Windows.Forms.TextBox
     Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
@@ -109,10 +108,10 @@ Partial Friend Class Valve_Form
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_LossMultipliers As AFT.AFTTabPage
+    Public WithEvents TAB_Curve_LossMultipliers As RENVEVIATabPage
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
-    Public WithEvents TAB_Curve_Graph As AFT.AFTTabPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
 
 End Class

@@ -120,13 +120,13 @@ Partial Friend Class Valve_Form
         ' While the form loads, list edits and checks are skipped.
         If LoadFlag = True Then Exit Sub
         If Not CMB_EventOperator_FirstEvent.SelectedIndex = 2 Then
-            If CMB_EventOperator_FirstEvent.AFTList.Item(2).Name = GetOperatorText(2) And
-               CMB_EventOperator_FirstEvent.AFTList.Item(2).Value = 2 Then
+            If CMB_EventOperator_FirstEvent.RENVEVIAList.Item(2).Name = GetOperatorText(2) And
+               CMB_EventOperator_FirstEvent.RENVEVIAList.Item(2).Value = 2 Then
                 ' Once the selection leaves position 2, the entry at position 2 is dropped, but
                 ' only if it still has the name and value of operator 2, so a later entry that has
                 ' moved into that slot is never removed. This assumes the list holds at least
                 ' three items.
-                CMB_EventOperator_FirstEvent.AFTList.Remove(CMB_EventOperator_FirstEvent.AFTList.Item(2))
+                CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList.Item(2))
                 ' A selection above 2 is lowered by one so it still points at the same entry after
                 ' the removal; for example, 3 becomes 2.
                 If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then CMB_EventOperator_FirstEvent.SelectedIndex -= 1
@@ -139,11 +139,11 @@ Partial Friend Class Valve_Form
         CMB_EventOperator_SecondEvent.SelectedIndexChanged
         If LoadFlag = True Then Exit Sub
         If Not CMB_EventOperator_SecondEvent.SelectedIndex = 2 Then
-            If CMB_EventOperator_SecondEvent.AFTList.Item(2).Name = GetOperatorText(2) And
-               CMB_EventOperator_SecondEvent.AFTList.Item(2).Value = 2 Then
+            If CMB_EventOperator_SecondEvent.RENVEVIAList.Item(2).Name = GetOperatorText(2) And
+               CMB_EventOperator_SecondEvent.RENVEVIAList.Item(2).Value = 2 Then
                 ' Same rule as for the first event. The entry at position 2 is removed only while
                 ' it is still operator 2, and only once the user has picked something else.
-                CMB_EventOperator_SecondEvent.AFTList.Remove(CMB_EventOperator_SecondEvent.AFTList.Item(2))
+                CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList.Item(2))
                 If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then CMB_EventOperator_SecondEvent.SelectedIndex -= 1
             End If
         End If
@@ -159,7 +159,7 @@ Partial Friend Class Valve_Form
             ' Conversion must run before PreviousEquivLengthUnits is updated below, because it
             ' reads the old units from that field.
             ConvertEquivLengthUnitsForForm()
-            FormJctObj.JValve.EquivLengthUnits = CMB_LengthUnits.AFTListSelectedNameDisplayText
+            FormJctObj.JValve.EquivLengthUnits = CMB_LengthUnits.RENVEVIAListSelectedNameDisplayText
             LBL_AdjustedLengthUnits.Text = CMB_LengthUnits.Text
             PreviousEquivLengthUnits = CMB_LengthUnits.Text
         End If
@@ -181,7 +181,7 @@ Partial Friend Class Valve_Form
             Else
                 CurUnits = PreviousEquivLengthUnits
             End If
-            Dim NewUnits As String = CMB_LengthUnits.AFTListSelectedNameText
+            Dim NewUnits As String = CMB_LengthUnits.RENVEVIAListSelectedNameText
             Dim TempVal As Single = CommonNumbers.CSingle(TXT_LengthVal.Text, False, False)
             Dim TempVal2 As Single = CommonNumbers.CSingle(TXT_AdjustedLengthVal.Text, False, False)
             ' Str puts a leading space before non-negative numbers and always writes "." as the

@@ -423,12 +423,12 @@ Partial Friend Class Valve_Form
 		With CMB_AutofillGrid
 			.BindStart()
 
-			.AFTListAdd("1", -1)
-			.AFTListAdd("2", -1)
-			.AFTListAdd("5", -1)
-			.AFTListAdd("10", -1)
-			.AFTListAdd("20", -1)
-			.AFTListAdd("25", -1)
+			.RENVEVIAListAdd("1", -1)
+			.RENVEVIAListAdd("2", -1)
+			.RENVEVIAListAdd("5", -1)
+			.RENVEVIAListAdd("10", -1)
+			.RENVEVIAListAdd("20", -1)
+			.RENVEVIAListAdd("25", -1)
 
 			.BindEnd()
 

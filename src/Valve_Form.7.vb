@@ -259,10 +259,10 @@ ExitSub:
         If Len(CMB_SameAs.Text) = 0 Then Exit Sub
         ' The parent data entry is recognised only at index 0.
         If CMB_SameAs.Text = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            ViewJctIndex = CMB_SameAs.AFTListSelectedValue
+            ViewJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             CopyOtherJct(ViewJctIndex, 0, True)
         Else
-            ViewJctIndex = CMB_SameAs.AFTListSelectedValue
+            ViewJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
             ViewJctTag = JctObj(ViewJctIndex).Number
             ' Copying a junction onto itself is skipped.
             If ViewJctIndex = CurrentJctIndex Then Exit Sub

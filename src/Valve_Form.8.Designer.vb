@@ -22,7 +22,7 @@ Partial Class Valve_Form
     Friend WithEvents LBL_AutoFill_PctSymbol As System.Windows.Forms.Label
     Friend WithEvents BTN_EditPctOpenGrid As AFTButtonSplit
     Public WithEvents BTN_ShowCVOpenPctGraph As System.Windows.Forms.Button
-    Public WithEvents CMB_AutofillGrid As AFTComboBox
+    Public WithEvents CMB_AutofillGrid As RENVEVIAComboBox
     Public WithEvents BTN_AutofillGrid As System.Windows.Forms.Button
     Public WithEvents TXT_CheckOpenPct As System.Windows.Forms.TextBox
     Public WithEvents CMB_FlowAreaUnits As SelteVel
@@ -39,8 +39,8 @@ Partial Class Valve_Form
     Friend WithEvents TXT_LengthVal As System.Windows.Forms.TextBox
     Friend WithEvents LBL_AdjustedLengthVal As System.Windows.Forms.Label
     Friend WithEvents LBL_LengthVal As System.Windows.Forms.Label
-    Friend WithEvents CMB_HandbookPctOpen As AFTComboBox
-    Friend WithEvents CMB_ValveSubtype As AFTComboBox
+    Friend WithEvents CMB_HandbookPctOpen As RENVEVIAComboBox
+    Friend WithEvents CMB_ValveSubtype As RENVEVIAComboBox
     Friend WithEvents LBL_HandbookPctOpen As System.Windows.Forms.Label
     Friend WithEvents LBL_ValveSubtype As System.Windows.Forms.Label
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox

@@ -212,7 +212,7 @@ Partial Friend Class Valve_Form
     ''' (no icon) otherwise.
     ''' </summary>
     Private Sub CheckOptionalDataOnTab()
-        Dim tabPage As AFTTabPage
+        Dim tabPage As RENVEVIATabPage
         tabPage = TAB_Optional
         tabPage.Text = If(String.IsNullOrEmpty(TAB_Optional.Text), "", TAB_Optional.Text.Trim)
 
@@ -270,7 +270,7 @@ Partial Friend Class Valve_Form
                     Case alternateLossMethodEnum.alternateLossMethod3K
                         ' The list value 11 and the user source both mark the three loss boxes as
                         ' required.
-                        If CMB_AltLoss.AFTListSelectedValue = 11 Or OPT_ValveSource_User.Checked Then
+                        If CMB_AltLoss.RENVEVIAListSelectedValue = 11 Or OPT_ValveSource_User.Checked Then
                             TXT_Loss.BackColor = JunctionHighlightColor
                             TXT_Loss2.BackColor = JunctionHighlightColor
                             TXT_Loss3.BackColor = JunctionHighlightColor
@@ -281,13 +281,13 @@ Partial Friend Class Valve_Form
 
                         ' The list value 3 and the user source both mark the length box as
                         ' required.
-                        If CMB_AltLoss.AFTListSelectedValue = 3 Or OPT_ValveSource_User.Checked Then
+                        If CMB_AltLoss.RENVEVIAListSelectedValue = 3 Or OPT_ValveSource_User.Checked Then
                             TXT_LengthVal.BackColor = JunctionHighlightColor
                         End If
 
                 End Select
 
-                Select Case CMB_BaseAreaType.AFTListSelectedValue
+                Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
                     Case CInt(BaseAreaTypeEnum.baseAreaInputDiameter), CInt(BaseAreaTypeEnum.baseAreaInputArea)
                         TXT_UserBaseArea.BackColor = JunctionHighlightColor
                 End Select
@@ -389,7 +389,7 @@ Partial Friend Class Valve_Form
 
                     Case .OPT_ValveSource_EquivLength.Checked
                         ' valvesource
-                        If .CMB_AltLoss.AFTListSelectedValue = 3 Or .OPT_ValveSource_User.Checked Then
+                        If .CMB_AltLoss.RENVEVIAListSelectedValue = 3 Or .OPT_ValveSource_User.Checked Then
                             .TXT_LengthVal.BackColor = JunctionHighlightColor
                             .TXT_AdjustedLengthVal.BackColor = SystemColors.Control
 
@@ -399,7 +399,7 @@ Partial Friend Class Valve_Form
                         End If
 
                     Case .OPT_ValveSource_Darby3K.Checked
-                        If .CMB_AltLoss.AFTListSelectedValue = 11 Or .OPT_ValveSource_User.Checked Then
+                        If .CMB_AltLoss.RENVEVIAListSelectedValue = 11 Or .OPT_ValveSource_User.Checked Then
                             .TXT_Loss.BackColor = JunctionHighlightColor
                             .TXT_Loss2.BackColor = JunctionHighlightColor
                             .TXT_Loss3.BackColor = JunctionHighlightColor

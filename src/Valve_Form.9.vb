@@ -34,17 +34,17 @@ Partial Friend Class Valve_Form
         ' these numbers.
         With CMB_RedPortType
             .BindStart()
-            .AFTListAdd("Ball Valve", 15)
-            .AFTListAdd("Gate Valve Type 1", 0)
-            .AFTListAdd("Gate Valve Type 2", 1)
-            .AFTListAdd("Globe Valve Type 1", 2)
-            .AFTListAdd("Globe Valve Type 2", 3)
-            .AFTListAdd("Angle Valve Type 1", 4)
-            .AFTListAdd("Angle Valve Type 2", 5)
-            .AFTListAdd("Angle Valve Type 3", 6)
-            .AFTListAdd("Plug Valve Type 1", 16)
-            .AFTListAdd("Plug Valve Type 2", 17)
-            .AFTListAdd("Plug Valve Type 3", 18)
+            .RENVEVIAListAdd("Ball Valve", 15)
+            .RENVEVIAListAdd("Gate Valve Type 1", 0)
+            .RENVEVIAListAdd("Gate Valve Type 2", 1)
+            .RENVEVIAListAdd("Globe Valve Type 1", 2)
+            .RENVEVIAListAdd("Globe Valve Type 2", 3)
+            .RENVEVIAListAdd("Angle Valve Type 1", 4)
+            .RENVEVIAListAdd("Angle Valve Type 2", 5)
+            .RENVEVIAListAdd("Angle Valve Type 3", 6)
+            .RENVEVIAListAdd("Plug Valve Type 1", 16)
+            .RENVEVIAListAdd("Plug Valve Type 2", 17)
+            .RENVEVIAListAdd("Plug Valve Type 3", 18)
             .BindEnd()
         End With
         CMB_CharacteristicSource.SelectedIndex = 0

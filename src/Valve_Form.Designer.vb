@@ -4,12 +4,12 @@ Partial Class Valve_Form
 
   Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
   Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
-  Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
-  Public WithEvents TAB_Curve As AFTTab
+  Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
+  Public WithEvents TAB_Curve As RENVEVIATab
   Public WithEvents CMB_UserBaseAreaUnits As SelteVel
   Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-  Public WithEvents CMB_BaseAreaType As AFTComboBox
-  Public WithEvents CMB_GenericValves As AFTComboBox
+  Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
+  Public WithEvents CMB_GenericValves As RENVEVIAComboBox
   Public WithEvents OPT_ValveSource_User As System.Windows.Forms.RadioButton
   Public WithEvents OPT_ValveSource_Handbook As System.Windows.Forms.RadioButton
   Public WithEvents FRM_ValveSource As System.Windows.Forms.GroupBox
@@ -33,7 +33,7 @@ Partial Class Valve_Form
   Public WithEvents LBL_PctOpen As System.Windows.Forms.Label
   Public WithEvents LBL_Loss As System.Windows.Forms.Label
   Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-  Public WithEvents TAB_LossModel As AFTTabPage
+  Public WithEvents TAB_LossModel As RENVEVIATabPage
   Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
   Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
   Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
@@ -41,11 +41,11 @@ Partial Class Valve_Form
   Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
   Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
   Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
-  Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
+  Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
   Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
   Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-  Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
-  Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
-  Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
-  Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
+  Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
+  Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
+  Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
+  Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
 End Class

@@ -33,9 +33,9 @@ Partial Friend Class Valve_Form
     Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GRA_Curve As AFTGraph
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
     Friend WithEvents CMB_RedPortUnits As SelteVel
-    Friend WithEvents CMB_RedPortType As AFTComboBox
+    Friend WithEvents CMB_RedPortType As RENVEVIAComboBox
     Friend WithEvents LBL_RedPortType As System.Windows.Forms.Label
     Friend WithEvents LBL_OutletAngle As System.Windows.Forms.Label
     Friend WithEvents LBL_InletAngle As System.Windows.Forms.Label
@@ -48,7 +48,7 @@ Partial Friend Class Valve_Form
     Friend WithEvents TXT_Loss2 As System.Windows.Forms.TextBox
     Friend WithEvents LBL_Loss2 As System.Windows.Forms.Label
     Friend WithEvents OPT_Loss_EquivLength As System.Windows.Forms.RadioButton
-    Friend WithEvents TAB_DesignAlerts As AFTTabPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents BTN_DAInvert As System.Windows.Forms.Button
@@ -64,13 +64,13 @@ Partial Friend Class Valve_Form
     Friend WithEvents BTN_EditTransGrid_SecondTransient As AFTButtonSplit
     Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
     Friend WithEvents FRM_XtSource As System.Windows.Forms.GroupBox
-    Friend WithEvents GRA_Characteristic As AFTGraph
+    Friend WithEvents GRA_Characteristic As RENVEVIAGraph
     Friend WithEvents BTN_UpdateCharGraph As System.Windows.Forms.Button
     Friend WithEvents LBL_CharGraphMaxVal As System.Windows.Forms.Label
     Friend WithEvents TXT_CharGraphMaxVal As System.Windows.Forms.TextBox
     Friend WithEvents BTN_UpdateTransGraph As System.Windows.Forms.Button
     Friend WithEvents LBL_TransGraphMaxVal As System.Windows.Forms.Label
-    Friend WithEvents GRA_TransientBehavior As AFTGraph
+    Friend WithEvents GRA_TransientBehavior As RENVEVIAGraph
     Friend WithEvents TXT_TransGraphMaxVal As System.Windows.Forms.TextBox
     Friend WithEvents LBL_AdjustedLengthUnits As System.Windows.Forms.Label
     Friend WithEvents LBL_LeftPanelDockGap4 As System.Windows.Forms.Label

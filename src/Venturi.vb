@@ -1936,13 +1936,13 @@ Friend Class Venturi
 
     End Function
 
-    Friend Sub SelectJctTypeMDParamsInListBox(LocalList As AFTCheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(LocalList As RENVEVIACheckedListBox)
         ' NOTE, Only called when a new junction is created
         '       The item array is ordered and added in the order it appears in the list that is shown
 
         With LocalList
-            For i As Integer = 0 To .AFTList.Count - 1
-                .SetItemChecked(i, JctTypeMDParamIsSelected(LocalList.AFTList(i).Value))
+            For i As Integer = 0 To .RENVEVIAList.Count - 1
+                .SetItemChecked(i, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(i).Value))
 
             Next i
         End With

@@ -4,8 +4,6 @@ Partial Class Venturi_Form
     Inherits System.Windows.Forms.Form
     Implements Junction_Mod.iCommonJunctionForm, Junction_Mod.iSpecWinCurveData, Junction_Mod.iSpecWinOptimization
 
-    Dim IsLoadingUnits As Boolean = False
-
     Dim AFTComboBoxesInitialized As Boolean = False
     Dim AFTListBoxesInitialized As Boolean = False
 
@@ -63,20 +61,20 @@ Partial Class Venturi_Form
     Public WithEvents LBL_DownstreamPipe As Label
     Public WithEvents LBL_UpstreamPipe As Label
     Public WithEvents FRM_Pipes As GroupBox
-    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents BTN_Jump As Button
-    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents CMB_Name As RENVEVIAComboBox
     Public WithEvents BTN_OK As Button
     Public WithEvents BTN_Cancel As Button
     Public WithEvents BTN_Help As Button
     Public WithEvents TXT_JctNumber As TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents TXT_RestrictedArea As TextBox
     Public WithEvents CMB_RestrictedAreaUnits As SelteVel
     Public WithEvents FRM_RestrictedArea As GroupBox
     Public WithEvents CMB_UserBaseAreaUnits As SelteVel
     Public WithEvents TXT_UserBaseArea As TextBox
-    Public WithEvents CMB_BaseAreaType As AFTComboBox
+    Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents FRM_BaseAreaType As GroupBox
     Public WithEvents TXT_FlowArea As TextBox
     Public WithEvents CMB_FlowAreaUnits As SelteVel

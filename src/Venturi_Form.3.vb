@@ -13,7 +13,7 @@ Partial Friend Class Venturi_Form
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Public WithEvents BTN_PerryHelp As System.Windows.Forms.Button
 
     Private FormJctObj As JunctionCommon
@@ -47,13 +47,13 @@ Partial Friend Class Venturi_Form
         End Set
     End Property
 
-    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -122,7 +122,7 @@ Partial Friend Class Venturi_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
@@ -164,7 +164,7 @@ Partial Friend Class Venturi_Form
         End Get
     End Property
 
-    Public ReadOnly Property cTab_Specs() As AFTTabPage Implements iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             ' Shared helpers asking for the specs tab get TAB_Notes from this member.
             Return TAB_Notes
@@ -265,7 +265,7 @@ Partial Friend Class Venturi_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return CMB_BaseAreaType
         End Get
@@ -323,7 +323,7 @@ Partial Friend Class Venturi_Form
         End Get
     End Property
 
-    Public ReadOnly Property cGRA_Curve() As AFTGraph Implements iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve() As RENVEVIAGraph Implements iSpecWinCurveData.cGRA_Curve
         Get
             Return GRA_Curve
         End Get
@@ -494,7 +494,7 @@ Partial Friend Class Venturi_Form
 
 
         ' Tab stop at 50 for the cost info list.
-        MaxRows = SetTabStopsInAFTListBox(Me.LST_CostsInfo, New Integer() {50})
+        MaxRows = SetTabStopsInRENVEVIAListBox(Me.LST_CostsInfo, New Integer() {50})
         TAB_Specs.SelectedTab = TAB_LossModel
     End Sub
 

@@ -105,10 +105,10 @@ Partial Friend Class Venturi_Form
 		' "Parent Junction Data" is a special entry only in the first position. It is copied with
 		' tag 0 and the parent flag set.
 		If ComboText = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-			OtherObjIndex = CMB_SameAs.AFTListSelectedValue
+			OtherObjIndex = CMB_SameAs.RENVEVIAListSelectedValue
 			CopyOtherJct(OtherObjIndex, 0, True)
 		Else
-			OtherObjIndex = CMB_SameAs.AFTListSelectedValue
+			OtherObjIndex = CMB_SameAs.RENVEVIAListSelectedValue
 			OtherObjTag = JctObj(OtherObjIndex).Number
 			' Copying a junction onto itself is skipped.
 			If OtherObjIndex = CurrentJctIndex Then Exit Sub
@@ -376,7 +376,7 @@ Partial Friend Class Venturi_Form
 				If LBL_AreaRatioUpstream.Text = "Undefined" Then LBL_AreaRatioUpstream.BackColor = FromColor
 				If CSingle(TXT_BaseArea.Text, False, False) = 0 Then
 				End If
-				BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
+				BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue
 				' A user base area is entered only for base area types 2 and 3, so only those
 				' types highlight it.
 				If BaseAreaType = 2 Or BaseAreaType = 3 Then TXT_UserBaseArea.BackColor = FromColor
@@ -566,7 +566,7 @@ Partial Friend Class Venturi_Form
 				MJPFlag = Change_ComboBox_ListIndex(CMB_MultiplierDiameterUnits, .XUnits, False, False, False)
 			End With
 			
-			CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
+			CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
 			' Only base area types of 2 and above carry a user-entered value.
 			If .BaseAreaType >= 2 Then
 				If UnitsExist(.BaseAreaUnits) = True Then
@@ -590,9 +590,9 @@ Partial Friend Class Venturi_Form
 					ItemIndex = Find_ListBox_ListIndex(LST_Constraints, .Constraint(I), False, False)
 					If ItemIndex >= 0 Then LST_Constraints.SetItemChecked(ItemIndex, True)
 				Next 
-				BTN_SelectConstraint_All.Enabled = CBool((LST_Constraints.AFTList.Count > 0))
-				BTN_SelectConstraint_None.Enabled = CBool((LST_Constraints.AFTList.Count > 0))
-				BTN_SelectConstraint_Invert.Enabled = CBool((LST_Constraints.AFTList.Count > 0))
+				BTN_SelectConstraint_All.Enabled = CBool((LST_Constraints.RENVEVIAList.Count > 0))
+				BTN_SelectConstraint_None.Enabled = CBool((LST_Constraints.RENVEVIAList.Count > 0))
+				BTN_SelectConstraint_Invert.Enabled = CBool((LST_Constraints.RENVEVIAList.Count > 0))
 			End If
 			
 			ClearOptions(FRM_Sizing)

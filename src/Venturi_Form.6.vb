@@ -73,7 +73,7 @@ Partial Friend Class Venturi_Form
         ' cleared so nothing is applied on load.
         Dim idx As Integer = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If idx > 0 Then
-            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", idx)
+            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", idx)
             CMB_SameAs.SelectedIndex = -1
         End If
 
@@ -149,7 +149,7 @@ Partial Friend Class Venturi_Form
 
 
     Private Sub CheckOptionalDataOnTab()
-        Dim TestTabPage As AFTTabPage
+        Dim TestTabPage As RENVEVIATabPage
         Dim LowLimit, HighLimit As Integer
         Dim lowlimitstr, highlimitstr As String
 
@@ -213,7 +213,7 @@ Partial Friend Class Venturi_Form
             End If
 
             .BaseAreaUnits = "None"
-            .BaseAreaType = CInt(CMB_BaseAreaType.AFTListSelectedValue)
+            .BaseAreaType = CInt(CMB_BaseAreaType.RENVEVIAListSelectedValue)
             ' No selection (-1) is treated as type 0. Only types 2 and above store the typed value
             ' and units; the others store 0 and "None".
             If .BaseAreaType < 0 Then .BaseAreaType = 0
@@ -423,7 +423,7 @@ Partial Friend Class Venturi_Form
 
     Private Sub CheckDesignAlertsOnTab()
 
-        Dim TestTabPage As AFTTabPage
+        Dim TestTabPage As RENVEVIATabPage
 
         TestTabPage = TAB_DesignAlerts
         TestTabPage.Text = TAB_DesignAlerts.Text.Trim
@@ -445,7 +445,7 @@ Partial Friend Class Venturi_Form
             CMB_UserBaseAreaUnits.BindStart()
             TXT_UserBaseArea.Text = ""
         Else
-            Select Case CMB_BaseAreaType.AFTListSelectedValue
+            Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
                 Case CommonSheetUserBaseAreaTypesEnum.uba_None, CommonSheetUserBaseAreaTypesEnum.uba_CalcFromArea, CommonSheetUserBaseAreaTypesEnum.uba_FlowArea, CommonSheetUserBaseAreaTypesEnum.uba_CalcFromDia
                     CMB_UserBaseAreaUnits.BindStart()
                     TXT_UserBaseArea.Text = ""

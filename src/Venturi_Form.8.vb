@@ -150,7 +150,7 @@ Partial Class Venturi_Form
             With GRD_Constants
                 If (Not (GRD_Constants.GetData(E.Row, 0) Is Nothing)) AndAlso GRD_Constants.GetData(E.Row, 0).ToString() <> "" AndAlso Not Double.TryParse(cellStr, 0.0) Then
                     E.DrawCell() ' draw the default cell First
-                    E.Graphics.DrawImage(My.Resources.renvevia16_AnalysisSetup_Undefined, rFlag)
+                    E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rFlag)
                     Exit Sub
                 End If
             End With

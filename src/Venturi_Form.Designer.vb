@@ -6,18 +6,18 @@ Partial Class Venturi_Form
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_LossMultipliers As AFTTabPage
+    Public WithEvents TAB_Curve_LossMultipliers As RENVEVIATabPage
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
-    Public WithEvents TAB_Curve_Graph As AFTTabPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_Curve_ParametersAndConstants As AFTTabPage
-    Public WithEvents TAB_Curve As AFTTab
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
+    Public WithEvents TAB_Curve As RENVEVIATab
     Public WithEvents LBL_Loss As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossModel As AFTTabPage
+    Public WithEvents TAB_LossModel As RENVEVIATabPage
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
@@ -34,19 +34,19 @@ Partial Class Venturi_Form
     Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents CMB_IconSize As RENVEVIAComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As AFTTabPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents BTN_Constraints As System.Windows.Forms.Button
     Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
-    Public WithEvents LST_Constraints As AFTCheckedListBox
+    Public WithEvents LST_Constraints As RENVEVIACheckedListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As AFTListBox
+    Public WithEvents LST_CostsInfo As RENVEVIAListBox
 End Class

@@ -42,7 +42,7 @@ Partial Friend Class Venturi_Form
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
-    Friend WithEvents BTN_EditLossGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
     Friend WithEvents LBL_LayersInfoHelp As System.Windows.Forms.LinkLabel
     ''' <summary>
     ''' This is a second ToolTip instance, separate from ToolTip1. Its delays and the tips it shows
@@ -54,11 +54,6 @@ Partial Friend Class Venturi_Form
     '---------------------------------------------------------------------------------------
     ' Form and UserControl Variables
     '---------------------------------------------------------------------------------------
-    Friend RENVEVIAComboBoxesInitialized As Boolean
-    ''' <summary>
-    ''' Boolean fields start False, so both flags read False until initialization code sets them.
-    ''' </summary>
-    Friend RENVEVIAListBoxesInitialized As Boolean
 
     'Form Usage (Create, Duplicate, Modify)
     Private mvarFormUsage As GlobalDeclarations.specwinUsageEnum

@@ -96,14 +96,14 @@ Module Version
 				' This removes the last 7 characters, the length of the " Viewer" suffix that
 				' SetVersionInfo can append. The name must be at least 7 characters long, or
 				' Substring throws.
-				VerString = GlobalDeclarations.RENVEVIAAppName.Substring(0, GlobalDeclarations.RENVEVIAAppName.Length - 7).Trim & " " & AppString
+				VerString = GlobalDeclarations.AFTAppName.Substring(0, GlobalDeclarations.AFTAppName.Length - 7).Trim & " " & AppString
 
 			ElseIf GlobalDeclarations.DemoType = CodeBase.GlobalDeclarations.DemoVersionTypes.Not_Demo Then
-				VerString = GlobalDeclarations.RENVEVIAAppName & " " & AppString
+				VerString = GlobalDeclarations.AFTAppName & " " & AppString
 			Else
 				' This removes the last 5 characters of the name, so the name must be at least 5
 				' characters long, or Substring throws.
-				VerString = GlobalDeclarations.RENVEVIAAppName.Substring(0, GlobalDeclarations.RENVEVIAAppName.Length - 5) & " " & AppString
+				VerString = GlobalDeclarations.AFTAppName.Substring(0, GlobalDeclarations.AFTAppName.Length - 5) & " " & AppString
 
 			End If
 
@@ -283,8 +283,8 @@ Module Version
 		GlobalDeclarations.AppNameVer = "Arrow 11"
 		GlobalDeclarations.AppVersion = "06110144"
 		' ADemoPrefix must be settled before these two names are built, because both end with it.
-		GlobalDeclarations.RENVEVIAAppName = GlobalDeclarations.AppName & ADemoPrefix
-		GlobalDeclarations.RENVEVIAAppNameVer = GlobalDeclarations.AppNameVer & ADemoPrefix
+		GlobalDeclarations.AFTAppName = GlobalDeclarations.AppName & ADemoPrefix
+		GlobalDeclarations.AFTAppNameVer = GlobalDeclarations.AppNameVer & ADemoPrefix
 
 		GlobalDeclarations.DemoType = CodeBase.GlobalDeclarations.DemoVersionTypes.Not_Demo
 		GlobalDeclarations.ChempakVersionRequired = "1.4"
@@ -332,13 +332,13 @@ Module Version
 
 		' The project name is upper-cased before comparing, so the prefix match ignores case.
 		' Replace removes every occurrence of the prefix, not only the leading one.
-		If ToUpperRENVEVIA(GlobalDeclarations.ProjectName).StartsWith("US - ") Then
-			FileType = ToUpperRENVEVIA(GlobalDeclarations.ProjectName).Replace("US - ", "")
-		ElseIf ToUpperRENVEVIA(GlobalDeclarations.ProjectName).StartsWith("METRIC - ") Then
-			FileType = ToUpperRENVEVIA(GlobalDeclarations.ProjectName).Replace("METRIC - ", "")
+		If ToUpperAFT(GlobalDeclarations.ProjectName).StartsWith("US - ") Then
+			FileType = ToUpperAFT(GlobalDeclarations.ProjectName).Replace("US - ", "")
+		ElseIf ToUpperAFT(GlobalDeclarations.ProjectName).StartsWith("METRIC - ") Then
+			FileType = ToUpperAFT(GlobalDeclarations.ProjectName).Replace("METRIC - ", "")
 		End If
 
-		UpCaseFileType = ToUpperRENVEVIA(FileType)
+		UpCaseFileType = ToUpperAFT(FileType)
 		' Only the showcase file changes GSCEnabled. For every other file the flag keeps its
 		' previous value.
 		Select Case UpCaseFileType
@@ -346,7 +346,7 @@ Module Version
 			Case "RENVEVIA ARROW DEMO SHOWCASE.ARO"
 				' The lookup uses the scenario at CurrentNumber, so that number must be a valid
 				' index in the scenario manager.
-				UpperscenFullPath = ToUpperRENVEVIA(ComponentData.ScenarioMgr.Scenario(ComponentData.ScenarioMgr.CurrentNumber).FullPath)
+				UpperscenFullPath = ToUpperAFT(ComponentData.ScenarioMgr.Scenario(ComponentData.ScenarioMgr.CurrentNumber).FullPath)
 				Select Case UpperscenFullPath
 
 					Case "WELCOME TO THE RENVEVIA ARROW DEMO!/GETTING STARTED WITH RESULTS/GOAL SEEK AND CONTROL (GSC) ADD-ON MODULE"

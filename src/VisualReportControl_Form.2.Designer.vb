@@ -17,7 +17,7 @@ Partial Class VisualReportControl_Form
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents TAB_ColorMap As AFTTabPage
+    Public WithEvents TAB_ColorMap As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Friend WithEvents RadioBtnAutoColorMap As System.Windows.Forms.RadioButton
     Friend WithEvents RadioBtnUserColorMap As System.Windows.Forms.RadioButton
@@ -26,7 +26,7 @@ Partial Class VisualReportControl_Form
     Public WithEvents CHK_Absolute As System.Windows.Forms.CheckBox
     Public WithEvents BTN_SetColors As System.Windows.Forms.Button
     Public WithEvents CMB_Units As SelteVel
-    Public WithEvents CMB_Parameter As AFTComboBox
+    Public WithEvents CMB_Parameter As RENVEVIAComboBox
     Public WithEvents BTN_AddColor As System.Windows.Forms.Button
     Public WithEvents FRM_ColorValue As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Operation_GreaterThan As System.Windows.Forms.RadioButton
@@ -49,14 +49,14 @@ Partial Class VisualReportControl_Form
     Public WithEvents BTN_RemoveColor_ClearAll As System.Windows.Forms.Button
     Public WithEvents LBL_InOutDescription_ColorMap As System.Windows.Forms.Label
     Public WithEvents BTN_RemoveColor_RemoveSetting As System.Windows.Forms.Button
-    Public WithEvents TAB_ShowSelected As AFTTabPage
+    Public WithEvents TAB_ShowSelected As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents FRA_ShowJcts As System.Windows.Forms.GroupBox
     Public WithEvents FRA_ShowPipes As System.Windows.Forms.GroupBox
     Public WithEvents LBL_InOutDescription_ShowSelected As System.Windows.Forms.Label
-    Public WithEvents TAB_GeneralDisplay As AFTTabPage
+    Public WithEvents TAB_GeneralDisplay As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents FRM_TextOptions As System.Windows.Forms.GroupBox
-    Public WithEvents LST_TextOptions As AFTCheckedListBox
+    Public WithEvents LST_TextOptions As RENVEVIACheckedListBox
     Public WithEvents FRM_Font As System.Windows.Forms.GroupBox
 End Class

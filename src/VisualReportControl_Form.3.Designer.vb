@@ -11,10 +11,10 @@ Partial Class VisualReportControl_Form
     Public WithEvents LBL_TitleFontCaption As Label
     Public WithEvents LBL_TextFontCaption As Label
     Public WithEvents FRM_NumberFormat As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_Digits As CodeBase.AFTComboBox
+    Public WithEvents CMB_Digits As CodeBase.RENVEVIAComboBox
     Public WithEvents LBL_Digits As System.Windows.Forms.Label
     Public WithEvents LBL_InOutDescription_GeneralDisplay As System.Windows.Forms.Label
-    Public WithEvents TAB_DisplayParameters As CodeBase.AFTTabPage
+    Public WithEvents TAB_DisplayParameters As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Friend WithEvents LVW_OutParamDescription As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
@@ -29,8 +29,8 @@ Partial Class VisualReportControl_Form
     Public WithEvents BTN_SelectPipeParameters_Invert As System.Windows.Forms.Button
     Public WithEvents OPT_FilterParams_OutputControl As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FilterParams_AllAvailable As System.Windows.Forms.RadioButton
-    Public WithEvents TAB_Output As CodeBase.AFTTab
-    Public WithEvents ComboBoxNumberofConditions As CodeBase.AFTComboBox
+    Public WithEvents TAB_Output As CodeBase.RENVEVIATab
+    Public WithEvents ComboBoxNumberofConditions As CodeBase.RENVEVIAComboBox
     Public WithEvents LabelNumberofConditions As System.Windows.Forms.Label
     Public WithEvents ButtonGenerateColorMap As System.Windows.Forms.Button
     Public WithEvents LabelHeaderColorMapMax As System.Windows.Forms.Label

@@ -348,7 +348,7 @@ Partial Class VisualReportControl_Form
         'larger values will all be mapped to the same color.
         ConditionRange = (Max - Min) / NumberofConditions
         ' The step is rounded once, here, so every boundary is built with the same step.
-        ConditionRange = CommonNumbers.FormattedNumber(ConditionRange, ConditionRange, ConditionRange, CInt(CMB_Digits.AFTListSelectedNameText))
+        ConditionRange = CommonNumbers.FormattedNumber(ConditionRange, ConditionRange, ConditionRange, CInt(CMB_Digits.RENVEVIAListSelectedNameText))
 
         LastMax = ConvertedMin + (NumberofConditions - 1) * ConditionRange
         DataValues(0) = ConvertedMin
@@ -395,7 +395,7 @@ Partial Class VisualReportControl_Form
             ' For values below 1 the zeros right after the decimal symbol are counted, so the
             ' digit count applies to significant digits. For example, 0.0123 with 2 digits has one
             ' leading zero, is scaled by 10^3 to 12.3, rounds up to 13 and returns 0.013.
-            OriginalValue = OriginalValue * (10 ^ (characterCount + CDbl(CMB_Digits.AFTListSelectedNameText)))
+            OriginalValue = OriginalValue * (10 ^ (characterCount + CDbl(CMB_Digits.RENVEVIAListSelectedNameText)))
             ' IsMin rounds down and every other call rounds up. A lower bound therefore never ends
             ' above its input, and an upper bound never ends below it.
             If IsMin Then
@@ -403,19 +403,19 @@ Partial Class VisualReportControl_Form
             Else
                 OriginalValue = Ceiling(OriginalValue)
             End If
-            OriginalValue = OriginalValue / (10 ^ (characterCount + CDbl(CMB_Digits.AFTListSelectedNameText)))
+            OriginalValue = OriginalValue / (10 ^ (characterCount + CDbl(CMB_Digits.RENVEVIAListSelectedNameText)))
         Else
             ' For values of 1 or more, endOfNumberLoc is the number of characters before the
             ' decimal symbol. So 1234.5 with 2 digits is divided by 10^2 to 12.345, rounds up to
             ' 13 and returns 1300. A value with no decimal symbol uses its full length, so 250
             ' stays 250.
-            OriginalValue = OriginalValue / (10 ^ (endOfNumberLoc - CDbl(CMB_Digits.AFTListSelectedNameText)))
+            OriginalValue = OriginalValue / (10 ^ (endOfNumberLoc - CDbl(CMB_Digits.RENVEVIAListSelectedNameText)))
             If IsMin Then
                 OriginalValue = Floor(OriginalValue)
             Else
                 OriginalValue = Ceiling(OriginalValue)
             End If
-            OriginalValue = OriginalValue * (10 ^ (endOfNumberLoc - CDbl(CMB_Digits.AFTListSelectedNameText)))
+            OriginalValue = OriginalValue * (10 ^ (endOfNumberLoc - CDbl(CMB_Digits.RENVEVIAListSelectedNameText)))
         End If
 
         returnValue = OriginalValue

@@ -446,7 +446,7 @@ Partial Friend Class VisualReportControl_Form
     ''' </summary>
     Private Sub BTN_SelectSpecial_Click(ByVal Sender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSelectSpcJcts.Click, btnSelectSpcPipes.Click
         Dim GRD_Display As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-        Dim LST_Show As AFTCheckedListBox
+        Dim LST_Show As RENVEVIACheckedListBox
         Dim Row As Integer
         Dim SelSpec As SelectSpecial_Form
         Dim IsPipeGrid As Boolean
@@ -470,7 +470,7 @@ Partial Friend Class VisualReportControl_Form
         Cursor.Current = Cursors.WaitCursor
         For Row = 2 To GRD_Display.Rows - 1
             If GRD_Display.GetCellCheck(Row, 0) = CheckEnum.Checked Then
-                LST_Show.AFTListSetCheckedItem(GRD_Display.Rowdata(Row))
+                LST_Show.RENVEVIAListSetCheckedItem(GRD_Display.Rowdata(Row))
             End If
         Next Row
         Cursor.Current = Cursors.Default
@@ -610,7 +610,7 @@ Partial Friend Class VisualReportControl_Form
     ''' "." while layout is suspended. Each name needs enough spaces, as IndexOf returns -1
     ''' otherwise and Substring then throws.
     ''' </summary>
-    Private Sub ClearValueAtTab(ByRef LocalTabStop As Integer, ByRef ShowList As AFTListBox)
+    Private Sub ClearValueAtTab(ByRef LocalTabStop As Integer, ByRef ShowList As RENVEVIAListBox)
         Dim StrPart1 As String
         Dim StrPart2 As String
         Dim Strout As String
@@ -623,12 +623,12 @@ Partial Friend Class VisualReportControl_Form
         ' so there was a noticeable non-responsiveness issue when the user selected an option.
         ShowList.SuspendLayout()
 
-        For index = ShowList.AFTList.Count - 1 To 0 Step -1
+        For index = ShowList.RENVEVIAList.Count - 1 To 0 Step -1
 
             If (ShowList.GetSelected(index) = True) Then
                 'we have a selected index
                 'clon original string
-                Strout = ShowList.AFTList(index).Name
+                Strout = ShowList.RENVEVIAList(index).Name
 
                 'get to position calculate total simbols for spaces in one Part
                 Pos = 0
@@ -647,7 +647,7 @@ Partial Friend Class VisualReportControl_Form
                 Pos = Strout.IndexOf(" ", Pos + 1)
                 StrPart2 = Strout.Substring(Pos + 1)
 
-                ShowList.AFTListChangeNameText(index, StrPart1 & "." & StrPart2)
+                ShowList.RENVEVIAListChangeNameText(index, StrPart1 & "." & StrPart2)
                 ShowList.SetSelected(index, True)
             End If
         Next index
@@ -663,7 +663,7 @@ Partial Friend Class VisualReportControl_Form
 
         If CMB_Parameter.SelectedIndex < 0 Then Exit Sub
 
-        Param = CMB_Parameter.AFTListSelectedValue
+        Param = CMB_Parameter.RENVEVIAListSelectedValue
 
         If InOutType <= 1 Then
             OutParam = PipeOutputParams(Param)
@@ -694,7 +694,7 @@ Partial Friend Class VisualReportControl_Form
             LBL_ColorMapUnits.Text = CMB_Units.Text.Trim
             LBL_ColorMapUnits.Visible = True
         Else
-            CMB_Units.AFTList.Clear()
+            CMB_Units.RENVEVIAList.Clear()
             CMB_Units.Enabled = False
             LBL_ColorMapUnits.Visible = False
 
@@ -707,7 +707,7 @@ Partial Friend Class VisualReportControl_Form
 
         OutParam = Nothing
 
-        If CMB_Parameter.AFTListSelectedNameText <> "" Then
+        If CMB_Parameter.RENVEVIAListSelectedNameText <> "" Then
             If LoadFlag = False Then
                 UpdateMinMaxText()
                 ' Once loading is done, changing the parameter rebuilds the automatic colour map,
@@ -734,7 +734,7 @@ Partial Friend Class VisualReportControl_Form
 
         LBL_ColorMapUnits.Text = CMB_Units.Text.Trim
 
-        If CMB_Units.AFTListSelectedNameText <> "" Then
+        If CMB_Units.RENVEVIAListSelectedNameText <> "" Then
             UpdateMinMaxText()
         End If
 
@@ -748,7 +748,7 @@ Partial Friend Class VisualReportControl_Form
     Private Sub UpdateMinMaxText()
 
         Try
-            Call FindVRColorMapMaxMin(InOutType, CMB_Parameter.AFTListSelectedValue, CMB_Units.AFTListSelectedNameText())
+            Call FindVRColorMapMaxMin(InOutType, CMB_Parameter.RENVEVIAListSelectedValue, CMB_Units.RENVEVIAListSelectedNameText())
             ConvertedMax = System.Convert.ToSingle(FormatToProperNumberOfDigits(Max, False))
             Me.LabelColorMapMaxValue.Text = CStr(ConvertedMax)
 
@@ -951,15 +951,15 @@ Partial Friend Class VisualReportControl_Form
         ComboBoxNumberofConditions.BindStart()
         ' The list offers 2 to 10, while ButtonGenerateColorMap_Click accepts up to 160.
         For Value = 2 To 10
-            ComboBoxNumberofConditions.AFTListAdd(Value, Value)
+            ComboBoxNumberofConditions.RENVEVIAListAdd(Value, Value)
         Next Value
 
         'choose and settle default value for Conditions COMBO list
         ComboBoxNumberofConditions.BindEnd()
-        ComboBoxNumberofConditions.AFTListSetSelectedItem("5", True)
+        ComboBoxNumberofConditions.RENVEVIAListSetSelectedItem("5", True)
 
         'force to define upper and lower values ocurrs when is load the form
-        If CMB_Units.AFTListSelectedNameText <> "" Then
+        If CMB_Units.RENVEVIAListSelectedNameText <> "" Then
             UpdateMinMaxText()
         End If
 

@@ -32,17 +32,17 @@ Partial Friend Class VisualReportControl_Form
             CMB_Parameter.SelectedIndex = -1
             Select Case InOutType
                 Case 0
-                    CMB_Parameter.AFTListSetSelectedItem(102, True)
+                    CMB_Parameter.RENVEVIAListSetSelectedItem(102, True)
                 Case 1
-                    CMB_Parameter.AFTListSetSelectedItem(14, True)
+                    CMB_Parameter.RENVEVIAListSetSelectedItem(14, True)
                 Case 2
-                    CMB_Parameter.AFTListSetSelectedItem(2, True)
+                    CMB_Parameter.RENVEVIAListSetSelectedItem(2, True)
             End Select
         Else
-            For ComboItem = 0 To CMB_Parameter.AFTList.Count - 1
+            For ComboItem = 0 To CMB_Parameter.RENVEVIAList.Count - 1
                 ' Entries are matched by Value, not by position.
-                If CMB_Parameter.AFTList(ComboItem).Value = VisualOutput.VRColorMapParam(InOutType) Then
-                    CMB_Parameter.SelectedItem = CMB_Parameter.AFTList(ComboItem)
+                If CMB_Parameter.RENVEVIAList(ComboItem).Value = VisualOutput.VRColorMapParam(InOutType) Then
+                    CMB_Parameter.SelectedItem = CMB_Parameter.RENVEVIAList(ComboItem)
                     Exit For
                 End If
             Next ComboItem
@@ -343,30 +343,30 @@ Partial Friend Class VisualReportControl_Form
         With VisualOutput
 
             'Text options
-            LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(0), .ShowTitle)
+            LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(0), .ShowTitle)
             ' AFTListGetIndex turns an item Value into its list position, so the list order can
             ' change without touching this code.
-            LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(1), .ShowFilename)
-            LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(4), .ShowScenarioName)
-            LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(3), .ShowUnits)
+            LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(1), .ShowFilename)
+            LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(4), .ShowScenarioName)
+            LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(3), .ShowUnits)
 
             'General options
-            If ComponentData.WorkspacePref.ShowGrid Then LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(5), .ShowGrid)
+            If ComponentData.WorkspacePref.ShowGrid Then LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(5), .ShowGrid)
             ' Like the grid entry above, this entry is set only when the feature exists; otherwise
             ' its check state is left as it was.
-            If GlobalDeclarations.FORMWorkspace.BackgroundPictureExists Then LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(6), .ShowBackgroundPicture)
-            LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(7), .UseClosedSymbols)
-            LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(8), .UseClosedStyle)
-            LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(11), .ShowWkspcSymbols)
+            If GlobalDeclarations.FORMWorkspace.BackgroundPictureExists Then LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(6), .ShowBackgroundPicture)
+            LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(7), .UseClosedSymbols)
+            LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(8), .UseClosedStyle)
+            LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(11), .ShowWkspcSymbols)
 
             'Transient Options
             If GlobalDeclarations.XTSEnabled And GlobalDeclarations.FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeTransientXTS Then
-                LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(9), .ShowTime)
+                LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(9), .ShowTime)
             End If
 
             If (GlobalDeclarations.IsAutomatedSizingUsedAny()) Then
 
-                LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(10), .VRShowLinkedPipes)
+                LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(10), .VRShowLinkedPipes)
 
             End If
 
@@ -406,7 +406,7 @@ Partial Friend Class VisualReportControl_Form
 
     End Sub
 
-    Private Sub SetValueAtTab(ByRef LocalTabStop As Integer, ByRef ShowList As AFTListBox)
+    Private Sub SetValueAtTab(ByRef LocalTabStop As Integer, ByRef ShowList As RENVEVIAListBox)
 
         'This routine truncates all items at the specified position
 
@@ -426,11 +426,11 @@ Partial Friend Class VisualReportControl_Form
 
         ' Runs from the last item to the first; only selected items are renamed, and each is
         ' selected again afterwards.
-        For ListPointer = (ShowList.AFTList.Count - 1) To 0 Step -1
+        For ListPointer = (ShowList.RENVEVIAList.Count - 1) To 0 Step -1
 
             If ShowList.GetSelected(ListPointer) Then
 
-                TestStr = ShowList.AFTList(ListPointer).Name
+                TestStr = ShowList.RENVEVIAList(ListPointer).Name
                 DelimFound = 0
 
                 For TabPointer = 1 To LocalTabStop - 1
@@ -446,7 +446,7 @@ Partial Friend Class VisualReportControl_Form
                 DelimFound = TestStr.IndexOf(" ", DelimFound + 1)
                 SecondStr = TestStr.Substring(DelimFound + 1)
 
-                ShowList.AFTListChangeNameText(ListPointer, FirstStr & "X" & SecondStr)
+                ShowList.RENVEVIAListChangeNameText(ListPointer, FirstStr & "X" & SecondStr)
 
                 ShowList.SetSelected(ListPointer, True)
 
@@ -488,8 +488,8 @@ Partial Friend Class VisualReportControl_Form
 
             ' Items are matched by Value, not position, using the same keys as
             ' LoadVisualControlOptions.
-            For ControlPtr = 0 To LST_TextOptions.AFTList.Count - 1
-                Select Case LST_TextOptions.AFTList(ControlPtr).Value
+            For ControlPtr = 0 To LST_TextOptions.RENVEVIAList.Count - 1
+                Select Case LST_TextOptions.RENVEVIAList(ControlPtr).Value
                     Case 0
                         .ShowTitle = LST_TextOptions.GetItemChecked(ControlPtr)
                     Case 1

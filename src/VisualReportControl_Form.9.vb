@@ -724,7 +724,7 @@ ErrHandler:
 
     End Sub
 
-    Private Sub txtSearchJ_RENVEVIASeachTextChanged(ByVal textSearch As String) Handles txtSearchJ.RENVEVIASearchTextChanged
+    Private Sub txtSearchJ_RENVEVIASeachTextChanged(ByVal textSearch As String) Handles txtSearchJ.AFTSearchTextChanged
         ' A junction type chosen in the combo takes precedence over the typed text.
         If txtSearchJ.ComboBox1.SelectedIndex = -1 Then
             SearchGrid(GRD_DisplayJunctions, textSearch)
@@ -734,7 +734,7 @@ ErrHandler:
 
     End Sub
 
-    Private Sub txtSearchP_RENVEVIASeachTextChanged(ByVal textSearch As String) Handles txtSearchP.RENVEVIASeachTextChanged
+    Private Sub txtSearchP_RENVEVIASeachTextChanged(ByVal textSearch As String) Handles txtSearchP.AFTSeachTextChanged
         ' Removes the "<Search>" placeholder once the user types next to it.
         If txtSearchP.Text <> "<Search>" AndAlso txtSearchP.Text.IndexOf("<Search>") >= 0 Then
             txtSearchP.Text = txtSearchP.Text.Replace("<Search>", "")

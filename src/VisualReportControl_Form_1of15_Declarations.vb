@@ -22,8 +22,6 @@ Partial Friend Class VisualReportControl_Form
     Public ToolTip1 As System.Windows.Forms.ToolTip
 
     'Tracks if there are RENVEVIA combo or list boxes that have to be initialized with the CreateControls method
-    Friend RENVEVIAComboBoxesInitialized As Boolean
-    Friend RENVEVIAListBoxesInitialized As Boolean
 
     ''' <summary>
     ''' Graphics here is not System.Drawing.Graphics, which has no VisualPrefInfo member; the name

@@ -101,7 +101,7 @@ Partial Friend Class VisualReport_Form
                 FORMMenus.tb_Edit_CreateAnnotation.Checked = False
 
                 If value = GlobalDeclarations.visualReportModeEnum.visualreportModePan Then
-                    DiagramVR.Tool = New AFTPan(DiagramVR)
+                    DiagramVR.Tool = New RENVEVIAPan(DiagramVR)
                     DiagramVR.Tool.Start()
                     FORMMenus.tsbPanVR.Checked = True
                     FORMMenus.tsbPointVR.Checked = False
@@ -606,7 +606,7 @@ Partial Friend Class VisualReport_Form
 
         ' The middle button pans unless the mouse wheel is disabled.
         If e.Button = Windows.Forms.MouseButtons.Middle And DisableMouseWheel = False Then
-            DiagramVR.Tool = New AFTPan(DiagramVR)
+            DiagramVR.Tool = New RENVEVIAPan(DiagramVR)
         Else
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 Select Case mvarVisualReportMode

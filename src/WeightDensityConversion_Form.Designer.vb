@@ -66,7 +66,7 @@ Partial Class WeightDensityConversion_Form
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.Enabled = False
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(79, 257)
         Me.BTN_OK.Name = "BTN_OK"
@@ -82,7 +82,7 @@ Partial Class WeightDensityConversion_Form
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(176, 257)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -98,7 +98,7 @@ Partial Class WeightDensityConversion_Form
         Me.BTN_Convert.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Convert.Enabled = False
         Me.BTN_Convert.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Convert.Image = My.Resources.Resources.renvevia16_Calculator
+        Me.BTN_Convert.Image = My.Resources.Resources.aft16_Calculator
         Me.BTN_Convert.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Convert.Location = New System.Drawing.Point(113, 173)
         Me.BTN_Convert.Name = "BTN_Convert"

@@ -1,13 +1,13 @@
 Partial Class WorkspaceLayers_ColorMap_Form
     Inherits System.Windows.Forms.UserControl
 
-    Friend WithEvents txtSearchP As RENVEVIATextBoxSearch
+    Friend WithEvents txtSearchP As AFTTextBoxSearch
     Public WithEvents BTN_WorkSpcPipe As System.Windows.Forms.Button
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents chkJctData As System.Windows.Forms.CheckBox
     Public WithEvents BTN_WorkSpcJct As System.Windows.Forms.Button
     Friend WithEvents chkJctNum As System.Windows.Forms.CheckBox
-    Friend WithEvents txtSearchJ As RENVEVIAComboBoxSearch
+    Friend WithEvents txtSearchJ As AFTComboBoxSearch
     Friend WithEvents chkJctName As System.Windows.Forms.CheckBox
     Friend WithEvents chkJctIcon As System.Windows.Forms.CheckBox
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
@@ -57,11 +57,11 @@ Partial Class WorkspaceLayers_ColorMap_Form
     Friend WithEvents FRM_Colors As System.Windows.Forms.Panel
     Friend WithEvents CHK_ShowLines As System.Windows.Forms.CheckBox
     Friend WithEvents LBL_JctSizeValue As System.Windows.Forms.Label
-    Friend WithEvents TB_JCTSize As RENVEVIATrackBar
+    Friend WithEvents TB_JCTSize As AFTTrackBar
     Friend WithEvents LBL_JctSize As System.Windows.Forms.Label
     Friend WithEvents BTN_Defaults As System.Windows.Forms.Button
     Friend WithEvents CHK_UseGradient As System.Windows.Forms.CheckBox
-    Friend WithEvents TB_PipeThickness As RENVEVIATrackBar
+    Friend WithEvents TB_PipeThickness As AFTTrackBar
     Friend WithEvents LBL_PipeSize As System.Windows.Forms.Label
     Friend WithEvents CHK_ShowBorders As System.Windows.Forms.CheckBox
     Friend WithEvents LBL_PipeSizeValue As System.Windows.Forms.Label

@@ -27,11 +27,6 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
 
     End Sub
-    Dim FontArray(3) As Font
-    Dim Max As Single = 0.0#
-    Dim Min As Single = 0.0#
-    Dim MaxForDigits As Single = 0.0#
-    Dim MinForDigits As Single = 0.0#
 
     Private Sub VisualOptionsForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -87,14 +82,14 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         CMB_NumberOfConditions.BindStart()
         ' Offers 2 to 10 conditions, each with a value equal to its text.
         For I As Integer = 2 To 10
-            CMB_NumberOfConditions.AFTListAdd(CStr(I), I)
+            CMB_NumberOfConditions.RENVEVIAListAdd(CStr(I), I)
         Next
         CMB_NumberOfConditions.BindEnd()
 
         LoadColorMap()
 
         ' With no unit selected the min/max text is left as is.
-        If CMB_Units.AFTListSelectedNameText <> "" Then
+        If CMB_Units.RENVEVIAListSelectedNameText <> "" Then
             UpdateMinMaxText()
         End If
         EnableOrDisableButtons()

@@ -139,7 +139,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 			Exit Sub
 		End If
         LocalColorMapInfo.ParamID = CurrentParamID
-		LocalColorMapInfo.Units = CMB_Units.AFTListSelectedNameText
+		LocalColorMapInfo.Units = CMB_Units.RENVEVIAListSelectedNameText
         ' The label text must already be registered by SetColorMapParamListItem, or the dictionary
         ' lookup throws.
         LocalColorMapInfo.Group = GroupEnumByParameterName((LBL_SelectedParam.Text))
@@ -262,7 +262,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         Else
             CMB_Units.BindStart()
             ' BindStart and BindEnd bracket the clear so the list is emptied as one update.
-            CMB_Units.AFTList.Clear()
+            CMB_Units.RENVEVIAList.Clear()
             CMB_Units.BindEnd()
             CMB_Units.Enabled = False
         End If
@@ -300,7 +300,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         If Not LoadFlag Then
             LocalColorMapInfo.Group = Group
             LocalColorMapInfo.ParamID = ParamID
-            LocalColorMapInfo.Units = CMB_Units.AFTListSelectedNameText()
+            LocalColorMapInfo.Units = CMB_Units.RENVEVIAListSelectedNameText()
             LocalColorMapInfo.RefreshMaxMinValues()
             LabelColorMapMaxValue.Text = CStr(LocalColorMapInfo.Max)
             LabelColorMapMinValue.Text = CStr(LocalColorMapInfo.Min)
@@ -319,7 +319,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         If LoadFlag Then Exit Sub
         SetColorMapGridHeading()
         If Not LoadFlag Then
-            LocalColorMapInfo.Units = CMB_Units.AFTListSelectedNameText
+            LocalColorMapInfo.Units = CMB_Units.RENVEVIAListSelectedNameText
             LocalColorMapInfo.RefreshMaxMinValues()
             LabelColorMapMaxValue.Text = CStr(LocalColorMapInfo.Max)
             LabelColorMapMinValue.Text = CStr(LocalColorMapInfo.Min)
@@ -368,9 +368,9 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
             CurrentParamID = LocalColorMapInfo.ParamID
             SetColorMapParamOnLoad()
             ' Units are matched on InternalName, not on the displayed text.
-            For i = 0 To CMB_Units.AFTList.Count - 1
-                If CMB_Units.AFTList.Item(i).InternalName = LocalColorMapInfo.Units Then
-                    CMB_Units.SelectedItem = CMB_Units.AFTList.Item(i)
+            For i = 0 To CMB_Units.RENVEVIAList.Count - 1
+                If CMB_Units.RENVEVIAList.Item(i).InternalName = LocalColorMapInfo.Units Then
+                    CMB_Units.SelectedItem = CMB_Units.RENVEVIAList.Item(i)
                     Exit For
                 End If
             Next

@@ -195,7 +195,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     End Sub
     Private Sub BTN_DefaultLocation_Click(sender As Object, e As EventArgs) Handles BTN_DefaultLocation.Click
         Dim Msg As New Text.StringBuilder
-        Msg.Append("All current text locations will be reset to ").Append(RENVEVIAAppName).AppendLine(" default values.").AppendLine("Do you want to continue?")
+        Msg.Append("All current text locations will be reset to ").Append(AFTAppName).AppendLine(" default values.").AppendLine("Do you want to continue?")
 
         Dim Clicked = ShowMessage(Msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me)
 

@@ -67,11 +67,11 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         Me.FRM_Colors = New System.Windows.Forms.Panel()
         Me.CHK_ShowLines = New System.Windows.Forms.CheckBox()
         Me.LBL_JctSizeValue = New System.Windows.Forms.Label()
-        Me.TB_JCTSize = New CodeBase.RENVEVIATrackBar()
+        Me.TB_JCTSize = New CodeBase.AFTTrackBar()
         Me.LBL_JctSize = New System.Windows.Forms.Label()
         Me.BTN_Defaults = New System.Windows.Forms.Button()
         Me.CHK_UseGradient = New System.Windows.Forms.CheckBox()
-        Me.TB_PipeThickness = New CodeBase.RENVEVIATrackBar()
+        Me.TB_PipeThickness = New CodeBase.AFTTrackBar()
         Me.LBL_PipeSize = New System.Windows.Forms.Label()
         Me.CHK_ShowBorders = New System.Windows.Forms.CheckBox()
         Me.LBL_PipeSizeValue = New System.Windows.Forms.Label()
@@ -131,7 +131,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         Me.chkJctData = New System.Windows.Forms.CheckBox()
         Me.chkJctName = New System.Windows.Forms.CheckBox()
         Me.BTN_WorkSpcJct = New System.Windows.Forms.Button()
-        Me.txtSearchJ = New CodeBase.RENVEVIAComboBoxSearch()
+        Me.txtSearchJ = New CodeBase.AFTComboBoxSearch()
         Me.chkJctNum = New System.Windows.Forms.CheckBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.lblSelectedJct = New System.Windows.Forms.Label()
@@ -142,7 +142,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         Me.Panel6 = New System.Windows.Forms.Panel()
         Me.OPT_DisplayPipes_Selected = New System.Windows.Forms.RadioButton()
         Me.OPT_DisplayPipes_All = New System.Windows.Forms.RadioButton()
-        Me.txtSearchP = New CodeBase.RENVEVIATextBoxSearch()
+        Me.txtSearchP = New CodeBase.AFTTextBoxSearch()
         Me.BTN_WorkSpcPipe = New System.Windows.Forms.Button()
         Me.chkPipeLine = New System.Windows.Forms.CheckBox()
         Me.chkPipeData = New System.Windows.Forms.CheckBox()
@@ -439,7 +439,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         'PIC_Undefined
         '
         Me.PIC_Undefined.BackColor = System.Drawing.SystemColors.Control
-        Me.PIC_Undefined.Image = My.Resources.Resources.renvevia16_AnalysisSetup_Undefined
+        Me.PIC_Undefined.Image = My.Resources.Resources.aft16_AnalysisSetup_Undefined
         Me.PIC_Undefined.Location = New System.Drawing.Point(6, 41)
         Me.PIC_Undefined.Name = "PIC_Undefined"
         Me.PIC_Undefined.Size = New System.Drawing.Size(16, 16)
@@ -543,7 +543,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         'PIC_UserDefined
         '
         Me.PIC_UserDefined.BackColor = System.Drawing.SystemColors.Control
-        Me.PIC_UserDefined.Image = My.Resources.Resources.renvevia16_AnalysisSetup_UserDefined
+        Me.PIC_UserDefined.Image = My.Resources.Resources.aft16_AnalysisSetup_UserDefined
         Me.PIC_UserDefined.Location = New System.Drawing.Point(6, 4)
         Me.PIC_UserDefined.Name = "PIC_UserDefined"
         Me.PIC_UserDefined.Size = New System.Drawing.Size(21, 16)
@@ -746,7 +746,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         'PIC_AnimOutputWarning
         '
         Me.PIC_AnimOutputWarning.BackColor = System.Drawing.SystemColors.Control
-        Me.PIC_AnimOutputWarning.Image = My.Resources.Resources.renvevia16_AnalysisSetup_Undefined
+        Me.PIC_AnimOutputWarning.Image = My.Resources.Resources.aft16_AnalysisSetup_Undefined
         Me.PIC_AnimOutputWarning.Location = New System.Drawing.Point(78, 14)
         Me.PIC_AnimOutputWarning.Name = "PIC_AnimOutputWarning"
         Me.PIC_AnimOutputWarning.Size = New System.Drawing.Size(16, 16)
@@ -781,7 +781,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         Me.BTN_DefaultLocation.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_DefaultLocation.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_DefaultLocation.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_DefaultLocation.Image = My.Resources.Resources.renvevia16_Undo
+        Me.BTN_DefaultLocation.Image = My.Resources.Resources.aft16_Undo
         Me.BTN_DefaultLocation.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_DefaultLocation.Location = New System.Drawing.Point(11, 416)
         Me.BTN_DefaultLocation.Name = "BTN_DefaultLocation"
@@ -838,7 +838,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         Me.TB_JCTSize.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TB_JCTSize.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TB_JCTSize.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TB_JCTSize.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TB_JCTSize.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TB_JCTSize.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TB_JCTSize.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TB_JCTSize.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -893,7 +893,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         Me.TB_PipeThickness.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TB_PipeThickness.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TB_PipeThickness.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TB_PipeThickness.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TB_PipeThickness.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TB_PipeThickness.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TB_PipeThickness.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TB_PipeThickness.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -1206,7 +1206,7 @@ Friend Partial Class WorkspaceLayers_ColorMap_Form
         'PIC_PipesCannotAnimateInfo
         '
         Me.PIC_PipesCannotAnimateInfo.BackColor = System.Drawing.SystemColors.Control
-        Me.PIC_PipesCannotAnimateInfo.Image = My.Resources.Resources.renvevia16_warning_yellowTriangle
+        Me.PIC_PipesCannotAnimateInfo.Image = My.Resources.Resources.aft16_warning_yellowTriangle
         Me.PIC_PipesCannotAnimateInfo.Location = New System.Drawing.Point(244, 31)
         Me.PIC_PipesCannotAnimateInfo.Name = "PIC_PipesCannotAnimateInfo"
         Me.PIC_PipesCannotAnimateInfo.Size = New System.Drawing.Size(21, 16)

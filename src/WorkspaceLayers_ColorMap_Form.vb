@@ -39,11 +39,6 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Friend WithEvents GRD_AvailableParameters As DradaVan
 
     ''' <summary>
-    ''' Both flags start as False and are writable from anywhere in the assembly.
-    ''' </summary>
-    Friend RENVEVIAComboBoxesInitialized As Boolean
-    Friend RENVEVIAListBoxesInitialized As Boolean
-    ''' <summary>
     ''' These Integer fields start at 0 until something assigns them.
     ''' </summary>
     Private RefreshCheckBox As Integer

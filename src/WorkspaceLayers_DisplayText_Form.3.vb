@@ -56,7 +56,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
 
         Dim msg As New StringBuilder
 
-        msg.Append("All current text locations will be reset to ").Append(RENVEVIAAppName).AppendLine(" default values.") _
+        msg.Append("All current text locations will be reset to ").Append(AFTAppName).AppendLine(" default values.") _
            .AppendLine("Do you want to continue?")
 
         ' Label positions are only reset after the user answers Yes. Any other answer leaves every

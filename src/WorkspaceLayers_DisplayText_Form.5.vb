@@ -417,7 +417,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         'Change all highlighted results to be preferred display units
         With Form.LST_Units
             For Each index As Integer In .CheckedIndices
-                Dim item As RENVEVIAListItem = DirectCast(.Items(index), RENVEVIAListItem)
+                Dim item As AFTListItem = DirectCast(.Items(index), AFTListItem)
                 Dim FamilyNumber As Integer = item.Value
                 ' Each checked family is set to its preferred display unit in every row that uses
                 ' that family.

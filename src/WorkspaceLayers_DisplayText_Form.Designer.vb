@@ -50,7 +50,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
         Me.m_SetToUser = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_SetToApp = New System.Windows.Forms.ToolStripMenuItem()
-        Me.btn_Defaults = New CodeBase.RENVEVIAButtonSplit()
+        Me.btn_Defaults = New CodeBase.AFTButtonSplit()
         Me.GRD_AvailableParameters = New CodeBase.DradaVan()
         Me.BTN_SetColors = New System.Windows.Forms.Button()
         Me.OPT_DisplayPipes_Selected = New System.Windows.Forms.RadioButton()
@@ -117,7 +117,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
         Me.chkJctData = New System.Windows.Forms.CheckBox()
         Me.chkJctName = New System.Windows.Forms.CheckBox()
         Me.BTN_WorkSpcJct = New System.Windows.Forms.Button()
-        Me.txtSearchJ = New CodeBase.RENVEVIAComboBoxSearch()
+        Me.txtSearchJ = New CodeBase.AFTComboBoxSearch()
         Me.chkJctNum = New System.Windows.Forms.CheckBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.lblSelectedJct = New System.Windows.Forms.Label()
@@ -126,7 +126,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
         Me.pnlGRDPipe = New System.Windows.Forms.Panel()
         Me.Panel4 = New System.Windows.Forms.Panel()
         Me.Panel6 = New System.Windows.Forms.Panel()
-        Me.txtSearchP = New CodeBase.RENVEVIATextBoxSearch()
+        Me.txtSearchP = New CodeBase.AFTTextBoxSearch()
         Me.BTN_WorkSpcPipe = New System.Windows.Forms.Button()
         Me.chkPipeLine = New System.Windows.Forms.CheckBox()
         Me.chkPipeData = New System.Windows.Forms.CheckBox()
@@ -317,7 +317,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
         Me.BTN_DefaultLocation.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_DefaultLocation.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_DefaultLocation.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_DefaultLocation.Image = My.Resources.Resources.renvevia16_Undo
+        Me.BTN_DefaultLocation.Image = My.Resources.Resources.aft16_Undo
         Me.BTN_DefaultLocation.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_DefaultLocation.Location = New System.Drawing.Point(11, 512)
         Me.BTN_DefaultLocation.Name = "BTN_DefaultLocation"
@@ -459,7 +459,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
         Me.BTN_ResetToOutputControl.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ResetToOutputControl.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_ResetToOutputControl.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ResetToOutputControl.Image = My.Resources.Resources.renvevia16_Undo
+        Me.BTN_ResetToOutputControl.Image = My.Resources.Resources.aft16_Undo
         Me.BTN_ResetToOutputControl.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ResetToOutputControl.Location = New System.Drawing.Point(0, 28)
         Me.BTN_ResetToOutputControl.Name = "BTN_ResetToOutputControl"
@@ -545,7 +545,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
         '
         Me.BTN_SaveDisplayTextPrefs.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.BTN_SaveDisplayTextPrefs.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_SaveDisplayTextPrefs.Image = My.Resources.Resources.renvevia16_Save_As
+        Me.BTN_SaveDisplayTextPrefs.Image = My.Resources.Resources.aft16_Save_As
         Me.BTN_SaveDisplayTextPrefs.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_SaveDisplayTextPrefs.Location = New System.Drawing.Point(241, 512)
         Me.BTN_SaveDisplayTextPrefs.Name = "BTN_SaveDisplayTextPrefs"
@@ -560,7 +560,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
         '
         Me.BTN_LoadDisplayTextPrefs.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.BTN_LoadDisplayTextPrefs.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_LoadDisplayTextPrefs.Image = My.Resources.Resources.renvevia16_load2
+        Me.BTN_LoadDisplayTextPrefs.Image = My.Resources.Resources.aft16_load2
         Me.BTN_LoadDisplayTextPrefs.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_LoadDisplayTextPrefs.Location = New System.Drawing.Point(505, 542)
         Me.BTN_LoadDisplayTextPrefs.Name = "BTN_LoadDisplayTextPrefs"
@@ -645,7 +645,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
         Me.BTN_SetColors.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_SetColors.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_SetColors.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_SetColors.Image = My.Resources.Resources.renvevia16_Color_Mode_Spot_Color
+        Me.BTN_SetColors.Image = My.Resources.Resources.aft16_Color_Mode_Spot_Color
         Me.BTN_SetColors.Location = New System.Drawing.Point(269, 98)
         Me.BTN_SetColors.Name = "BTN_SetColors"
         Me.BTN_SetColors.RightToLeft = System.Windows.Forms.RightToLeft.No

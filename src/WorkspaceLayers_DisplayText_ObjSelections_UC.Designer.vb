@@ -100,7 +100,7 @@ Partial Class WorkspaceLayers_DisplayText_ObjSelections_UC
         Me.btn_JctShowAll = New System.Windows.Forms.ToolStripButton()
         Me.LBL_SelectedJcts = New System.Windows.Forms.ToolStripLabel()
         Me.tb_DefaultJct = New System.Windows.Forms.ToolStripButton()
-        Me.tab_PipesAndJunctions = New CodeBase.AFTTabPage()
+        Me.tab_PipesAndJunctions = New CodeBase.RENVEVIATabPage()
         Me.pnl_PipesAndJcts = New System.Windows.Forms.Panel()
         Me.pnl_Cat2 = New System.Windows.Forms.Panel()
         Me.pnl_Labels = New System.Windows.Forms.Panel()
@@ -1062,7 +1062,7 @@ Partial Class WorkspaceLayers_DisplayText_ObjSelections_UC
     Friend WithEvents tb_JctsNone As ToolStripButton
     Friend WithEvents tb_JunctionsSpecial As ToolStripButton
     Friend WithEvents tb_PipesNone As ToolStripButton
-    Public WithEvents tab_PipesAndJunctions As AFTTabPage
+    Public WithEvents tab_PipesAndJunctions As RENVEVIATabPage
     Public WithEvents pnl_PipesAndJcts As Panel
     Public WithEvents FRM_EventTab_FirstEvent As Panel
     Friend WithEvents tb_JctsInvert As ToolStripButton

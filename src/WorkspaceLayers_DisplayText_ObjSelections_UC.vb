@@ -53,11 +53,11 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
                 node.Visible = True
             Next
             Me.TreeList_Pipes.Selection.Clear()
-            For x As Integer = 0 To Filterer.LST_ShowPipes.AFTList.Count - 1
+            For x As Integer = 0 To Filterer.LST_ShowPipes.RENVEVIAList.Count - 1
                 If Filterer.LST_ShowPipes.GetItemChecked(x) Then
                     ' The lookup is by the Index column, so only rows of current-scenario objects
                     ' can match.
-                    Dim p As TreeListNode = Me.TreeList_Pipes.FindNodeByFieldValue("Index", Filterer.LST_ShowPipes.AFTListGetValue(Filterer.LST_ShowPipes.Items(x).Name))
+                    Dim p As TreeListNode = Me.TreeList_Pipes.FindNodeByFieldValue("Index", Filterer.LST_ShowPipes.RENVEVIAListGetValue(Filterer.LST_ShowPipes.Items(x).Name))
                     Me.TreeList_Pipes.Selection.Add(p)
                 End If
             Next
@@ -92,9 +92,9 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
                 node.Visible = True
             Next
             Me.TreeList_Jcts.Selection.Clear()
-            For x As Integer = 0 To Filterer.LST_ShowJcts.AFTList.Count - 1
+            For x As Integer = 0 To Filterer.LST_ShowJcts.RENVEVIAList.Count - 1
                 If Filterer.LST_ShowJcts.GetItemChecked(x) Then
-                    Dim p As TreeListNode = Me.TreeList_Jcts.FindNodeByFieldValue("Index", Filterer.LST_ShowJcts.AFTListGetValue(Filterer.LST_ShowJcts.Items(x).Name))
+                    Dim p As TreeListNode = Me.TreeList_Jcts.FindNodeByFieldValue("Index", Filterer.LST_ShowJcts.RENVEVIAListGetValue(Filterer.LST_ShowJcts.Items(x).Name))
                     Me.TreeList_Jcts.Selection.Add(p)
                 End If
             Next

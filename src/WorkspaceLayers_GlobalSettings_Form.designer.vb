@@ -58,7 +58,7 @@ Partial Class WorkspaceLayers_GlobalSettings_Form
         Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
-        Me.BTN_Defaults = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_Defaults = New CodeBase.AFTButtonSplit()
         Me.MNU_Defaults = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.MNU_SaveUserPrefs = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
@@ -434,7 +434,7 @@ Partial Class WorkspaceLayers_GlobalSettings_Form
         '
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.FlatAppearance.BorderColor = System.Drawing.SystemColors.ControlDarkDark
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_close
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(541, 288)
         Me.BTN_OK.Name = "BTN_OK"
@@ -686,7 +686,7 @@ Partial Class WorkspaceLayers_GlobalSettings_Form
     Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
     Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
-    Friend WithEvents BTN_Defaults As RENVEVIAButtonSplit
+    Friend WithEvents BTN_Defaults As AFTButtonSplit
     Friend WithEvents MNU_Defaults As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents MNU_SaveUserPrefs As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator

@@ -226,7 +226,7 @@ Partial Friend Class Workspace_Form
 					WorkspaceMode = workspaceModeEnum.workspaceModeNone
 				Else
 					'set the toolbar to allow pan
-					DiagramWS.Tool = New AFTPan(DiagramWS)
+					DiagramWS.Tool = New RENVEVIAPan(DiagramWS)
 					DiagramWS.Tool.Start()
 					FORMMenus.tsbPan.Checked = True
 					FORMMenus.tsbPoint.Checked = False
@@ -343,8 +343,6 @@ Partial Friend Class Workspace_Form
 	Private Sub tb_ZoomFit_ItemClick(sender As Object, e As ItemClickEventArgs) Handles tb_ZoomFit.ItemClick
 		FORMMenus.DoZoom("Fit", DiagramWS)
 	End Sub
-
-	Friend Property tb_ZoomGlobalTrackEnable As Boolean
 
 	Private Sub tb_ZoomGlobalTrack_ValueChanged1(sender As Object, e As EventArgs) Handles tb_ZoomGlobalTrack.EditValueChanged
 		' When the flag is off, the slider value can be set without triggering a zoom.

@@ -189,7 +189,7 @@ Partial Friend Class Workspace_Form
 #Region "Form Events"
 
     Private Sub pnlDiagram_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlDiagram.Resize
-        DiagramWS.RENVEVIACheckBounds()
+        DiagramWS.AFTCheckBounds()
     End Sub
 
 #End Region 'Form Events
@@ -298,7 +298,7 @@ Partial Friend Class Workspace_Form
                 PipeObj(PipeIndex).PipeIndex = MaxPipeIndex
                 PipeObj(PipeIndex).ScenarioName = ScenarioMgr.CurrentPathName
                 PipeObj(PipeIndex).Number = NewTag
-                PipeObj(PipeIndex).GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex) 'Link the Fortran Pipe object to the Go pipe
+                PipeObj(PipeIndex).GoPipe.AFTPipe = PipeObj(MaxPipeIndex) 'Link the Fortran Pipe object to the Go pipe
                 DiagramWS.AllowSelect = False
                 GoCurrentPipe = PipeObj(MaxPipeIndex).GoPipe
                 DiagramWS.Document.Add(GoCurrentPipe)
@@ -367,7 +367,7 @@ Partial Friend Class Workspace_Form
                 PipeObj(PipeIndex).Number = NewTag
                 ' Links the diagram object back to the model pipe. The model pipe is read back
                 ' through GoCurrentPipe.RENVEVIAPipe below.
-                PipeObj(PipeIndex).GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex) 'Link the Fortran Pipe object to the Go pipe
+                PipeObj(PipeIndex).GoPipe.AFTPipe = PipeObj(MaxPipeIndex) 'Link the Fortran Pipe object to the Go pipe
                 DiagramWS.AllowSelect = False
                 GoCurrentPipe = PipeObj(MaxPipeIndex).GoPipe
                 DiagramWS.Document.Add(GoCurrentPipe)
@@ -393,7 +393,7 @@ Partial Friend Class Workspace_Form
                 DiagramWS.GridSnapDrag = Northwoods.Go.GoViewSnapStyle.None
                 DiagramWS.Selection.Clear()
                 DiagramWS.Selection.Add(GoCurrentPipe)
-                Dim UserSpecifiedPipe As Pipe_Cls = GoCurrentPipe.RENVEVIAPipe
+                Dim UserSpecifiedPipe As Pipe_Cls = GoCurrentPipe.AFTPipe
 
                 'if a label column was not choose then skip pipe name, else place correct name from .dbf file
                 If (EGISWrapperPipes.GetSelectedLabelIndex <> -1) Then

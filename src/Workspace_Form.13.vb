@@ -21,7 +21,7 @@ Partial Class Workspace_Form
     ''' </summary>
     Friend Sub EPA_PlaceComponents(ByVal import As TransferEPA_Form.EPA_Info, ByVal JctCorrections As Dictionary(Of String, Integer), ByVal PipeCorrections As Dictionary(Of String, Integer), ByRef importForm As TransferEPA_Form)
 
-        Dim Jcts() As TransferEPA_Form.EPA_CommonJct = import.GetCommonJcts
+        Dim Jcts() As EPANetFile.EPA_CommonJct = import.GetCommonJcts
 
         Dim UnitType As EPA_UnitType
         UnitType = EPA_GetUnitType(import.options.Units)
@@ -214,7 +214,7 @@ Partial Class Workspace_Form
                             End If
 
                             'Get the pump data from the EPANET curve
-                            Dim dta As TransferEPA_Form.EPA_Curve = GetCurveFromNumber(Jcts(i).pump.CurveID, import.GetCurves)
+                            Dim dta As EPANetFile.EPA_Curve = GetCurveFromNumber(Jcts(i).pump.CurveID, import.GetCurves)
 
                             If dta IsNot Nothing Then
 
@@ -318,7 +318,7 @@ Partial Class Workspace_Form
                                 .JTank.UseTankVolumeData = 1 'yes, we are using tank volume data
 
                                 'Get the volume from the EPANET curve
-                                Dim dta As TransferEPA_Form.EPA_Curve = GetCurveFromNumber(Jcts(i).tank.CurveID, import.GetCurves)
+                                Dim dta As EPANetFile.EPA_Curve = GetCurveFromNumber(Jcts(i).tank.CurveID, import.GetCurves)
 
                                 If dta IsNot Nothing Then
                                 End If
@@ -436,7 +436,7 @@ Partial Class Workspace_Form
 
             ' Nothing entries in the pipe list are skipped without a warning and without advancing
             ' progress.
-            For Each Pipe1 As TransferEPA_Form.EPA_Pipe In import.GetPipes
+            For Each Pipe1 As EPANetFile.EPA_Pipe In import.GetPipes
 
 
                 If Pipe1 IsNot Nothing Then

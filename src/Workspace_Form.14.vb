@@ -25,7 +25,7 @@ Partial Class Workspace_Form
     End Enum
 
 
-    Public Function GetCurveFromNumber(ByVal CurveIDToFind As String, ByVal curves As TransferEPA_Form.EPA_Curve()) As TransferEPA_Form.EPA_Curve
+    Public Function GetCurveFromNumber(ByVal CurveIDToFind As String, ByVal curves As EPANetFile.EPA_Curve()) As EPANetFile.EPA_Curve
 
         'gets curve from array of curves
 
@@ -49,7 +49,7 @@ Partial Class Workspace_Form
         'returns true if outfall node(deadend) 
 
         Dim index As Integer, numInPipes As Integer = 0
-        Dim pipes As TransferEPA_Form.EPA_Pipe() = CType(import.GetPipes, TransferEPA_Form.EPA_Pipe())
+        Dim pipes As EPANetFile.EPA_Pipe() = CType(import.GetPipes, EPANetFile.EPA_Pipe())
 
         'cycle through pipes
         For index = 1 To pipes.Length - 1
@@ -75,7 +75,7 @@ Partial Class Workspace_Form
         'returns true if node with assigned flows
 
         Dim index As Integer, numInPipes As Integer = 0
-        Dim pipes As TransferEPA_Form.EPA_Pipe() = CType(import.GetPipes, TransferEPA_Form.EPA_Pipe())
+        Dim pipes As EPANetFile.EPA_Pipe() = CType(import.GetPipes, EPANetFile.EPA_Pipe())
 
         'cycle through pipes
         For index = 1 To pipes.Length - 1
@@ -668,8 +668,6 @@ Partial Class Workspace_Form
     End Sub
 
     'Annotate---------------
-
-    Friend Property WorkspaceMode As GlobalDeclarations.workspaceModeEnum
 
     Private Sub ToolboxAnnotation_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolboxAnnotation.MouseDown
         setWorkspaceMode(workspaceModeEnum.workspaceModeNone)

@@ -16,7 +16,6 @@ Partial Friend Class Workspace_Form
     Public WithEvents IMG_Clip As PictureBox
     Public WithEvents _IMG_HiddenJctIcon_0 As PictureBox
 
-    Friend Property BackgroundPicture As New RENVEVIAView_BackgroundImage
     ''' <summary>
     ''' VB array bounds are inclusive, so this holds 30 items, indexed 0 to 29.
     ''' </summary>
@@ -39,7 +38,7 @@ Partial Friend Class Workspace_Form
     ''' </summary>
     Friend Property ISOPointIndex As Integer = -1
 
-    Dim TempJunctions As New List(Of RENVEVIAView_Junction)
+    Dim TempJunctions As New List(Of AFTView_Junction)
     Dim LastPan As DateTime = Now
     Dim PreventMiddleMouseUpRevertToSelectionMode As Boolean = False
 

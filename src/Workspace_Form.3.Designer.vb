@@ -3,7 +3,7 @@ Partial Class Workspace_Form
 
     Friend WithEvents SetAllJunctionColorsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents pnlUndefined As System.Windows.Forms.Panel
-    Friend WithEvents pnlDiagram As RENVEVIAPanel
+    Friend WithEvents pnlDiagram As AFTPanel
     Friend WithEvents DiagramRenumber As Northwoods.Go.GoOverview
     Friend WithEvents IMGToolbox28 As System.Windows.Forms.ToolStripButton
     Friend WithEvents IMGToolbox29 As System.Windows.Forms.ToolStripButton
@@ -20,7 +20,6 @@ Partial Class Workspace_Form
     Friend WithEvents RepositoryItemZoomTrackBar1 As DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar
     Friend WithEvents BarSubItem1 As DevExpress.XtraBars.BarSubItem
     Friend WithEvents BarListItem1 As DevExpress.XtraBars.BarListItem
-    Friend WithEvents RenveviaLabelPoweredBy1 As DevExpress.XtraBars.BarStaticItem
     Friend WithEvents RepositoryItemHyperLinkEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
     Friend WithEvents tb_Zoom100 As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents SB_PipeInfo As DevExpress.XtraBars.BarStaticItem

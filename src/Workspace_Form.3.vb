@@ -14,7 +14,7 @@ Partial Class Workspace_Form
 #End Region
 
 #Region "Background pictures"
-    Friend Property BackgroundPicture As AFTView_BackgroundImage
+    Friend Property BackgroundPicture As New AFTView_BackgroundImage
 #End Region
 
     Friend Property SaveLastViewFlag() As Boolean

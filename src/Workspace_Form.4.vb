@@ -75,7 +75,7 @@ Partial Friend Class Workspace_Form
                     Catch outOfMem As OutOfMemoryException
                         Dim theMessage As New System.Text.StringBuilder
                         theMessage.AppendLine("There was a problem loading the background image.")
-                        theMessage.Append("Workspace out of memory. Try restarting " & RENVEVIAAppName & " to free up memory.")
+                        theMessage.Append("Workspace out of memory. Try restarting " & AFTAppName & " to free up memory.")
                         ShowMessage(theMessage,, MessageBoxIcon.Exclamation, Me)
                         BackgroundPictureExists = False
                     Catch ex As Exception
@@ -222,8 +222,6 @@ Partial Friend Class Workspace_Form
 
     End Sub
 
-    Friend Property ShowLockState As ShowLockStateEnum
-
     ''' <summary>
     ''' While the solution progress window is visible every key is swallowed. Zoom and scroll
     ''' shortcuts are handled first and return before the mode checks below.
@@ -278,14 +276,14 @@ Partial Friend Class Workspace_Form
         ElseIf lcntrlDown AndAlso eventArgs.KeyCode = Keys.Right Then
             ' Only scrolling right and down is followed by the bounds check.
             DiagramWS.ScrollLine(+1, 0)
-            DiagramWS.RENVEVIACheckBounds()
+            DiagramWS.AFTCheckBounds()
             Exit Sub
         ElseIf lcntrlDown AndAlso eventArgs.KeyCode = Keys.Up Then
             DiagramWS.ScrollLine(0, -1)
             Exit Sub
         ElseIf lcntrlDown AndAlso eventArgs.KeyCode = Keys.Down Then
             DiagramWS.ScrollLine(0, +1)
-            DiagramWS.RENVEVIACheckBounds()
+            DiagramWS.AFTCheckBounds()
             Exit Sub
         ElseIf WorkspaceMode = workspaceModeEnum.workspaceModePrepaste Then
             'Exit, ignore any other key presses
@@ -318,7 +316,7 @@ Partial Friend Class Workspace_Form
                         ' down, i.e. in the middle of a drag.
                         If MouseButtons = MouseButtons.Left Then
                             DiagramWS.Document.Remove(GoCurrentPipe)
-                            Call SwitchAndDelPipe(PipeIndexFromTag(GoCurrentPipe.RENVEVIAPipe.Number), 0, True)
+                            Call SwitchAndDelPipe(PipeIndexFromTag(GoCurrentPipe.AFTPipe.Number), 0, True)
                             GoCurrentPipe = Nothing
                         End If
                     End If
@@ -413,7 +411,6 @@ Partial Friend Class Workspace_Form
 
     End Sub
 
-    Friend Property ToolboxInitialized() As Boolean
     ''' <summary>
     ''' Slots 1 to 29 match junction type numbers. Must run once only: a second call would add every
     ''' handler again and fire each event twice, which is why Form_Load checks ToolboxInitialized.
@@ -475,7 +472,7 @@ Partial Friend Class Workspace_Form
 
         ToolboxInitialized = True
 
-        FathomDefaultsToolStripMenuItem.Text = "Load " & RENVEVIAAppName & " Defaults"
+        FathomDefaultsToolStripMenuItem.Text = "Load " & AFTAppName & " Defaults"
 
     End Sub
 
@@ -493,11 +490,11 @@ Partial Friend Class Workspace_Form
         Dim btm As New System.Drawing.Bitmap(FORMMenus.tb_Window_Workspace.Image)
         Me.Icon = System.Drawing.Icon.FromHandle(btm.GetHicon())
 
-        Dim handOpenImage As System.Drawing.Bitmap = My.Resources.renvevia16_hand
+        Dim handOpenImage As System.Drawing.Bitmap = My.Resources.aft16_hand
         ' The pink colour in these resources is the transparency key for the cursors.
         handOpenImage.MakeTransparent(System.Drawing.Color.FromArgb(255, 174, 201))
         CursorHandOpen = New System.Windows.Forms.Cursor(handOpenImage.GetHicon())
-        Dim handGrabImage As System.Drawing.Bitmap = My.Resources.renvevia16_handclosed
+        Dim handGrabImage As System.Drawing.Bitmap = My.Resources.aft16_handclosed
         handGrabImage.MakeTransparent(System.Drawing.Color.FromArgb(255, 174, 201))
         CursorHandGrab = New System.Windows.Forms.Cursor(handGrabImage.GetHicon())
         Dim renumberJctImage As System.Drawing.Bitmap = My.Resources.RenumberJunction
@@ -507,9 +504,9 @@ Partial Friend Class Workspace_Form
         renumberPipeImage.MakeTransparent(System.Drawing.Color.FromArgb(255, 174, 201))
         CursorRenumberPipe = New System.Windows.Forms.Cursor(renumberPipeImage.GetHicon())
         ' The move cursors are used without a transparency key.
-        Dim moveImage As System.Drawing.Bitmap = My.Resources.renvevia16_Move
+        Dim moveImage As System.Drawing.Bitmap = My.Resources.aft16_Move
         CursorMove = New System.Windows.Forms.Cursor(moveImage.GetHicon())
-        Dim moveEmptyImage As System.Drawing.Bitmap = My.Resources.renvevia16_MoveEmpty
+        Dim moveEmptyImage As System.Drawing.Bitmap = My.Resources.aft16_MoveEmpty
         CursorEmpty = New System.Windows.Forms.Cursor(moveEmptyImage.GetHicon())
 
         'Workspace tool bar
@@ -539,7 +536,7 @@ Partial Friend Class Workspace_Form
 
         ' The custom selecting and rubber-band tools take the place of the standard GoDiagram
         ' tools.
-        DiagramWS.ReplaceMouseTool(GetType(GoToolSelecting), New RENVEVIASelectingTool(DiagramWS))
+        DiagramWS.ReplaceMouseTool(GetType(GoToolSelecting), New AFTSelectingTool(DiagramWS))
         DiagramWS.ReplaceMouseTool(GetType(GoToolRubberBanding), New RENVEVIARubberBandingTool(DiagramWS))
 
         If FormOverview Is Nothing Then
@@ -571,7 +568,7 @@ Partial Friend Class Workspace_Form
         setWorkspaceMode(workspaceModeEnum.workspaceModeNone)
 
         'Set magnifier state
-        FORMMDI.tb_Workspace_Magnifier.ImageOptions.Image = My.Resources.RENVEVIA16_Fisheye
+        FORMMDI.tb_Workspace_Magnifier.ImageOptions.Image = My.Resources.AFT16_Fisheye
         FORMMDI.tb_Workspace_Magnifier_EyeSizeLarge.Checked = False
         FORMMDI.tb_Workspace_Magnifier_EyeSizeMedium.Checked = True
         FORMMDI.tb_Workspace_Magnifier_EyeSizeSmall.Checked = False
@@ -590,12 +587,12 @@ Partial Friend Class Workspace_Form
             FormMagnifier.MagnifierVisible = False
             FormMagnifier.Hide()
             ' The toolbar icon shows the checked fisheye only while the magnifier is on.
-            FORMMDI.tb_Workspace_Magnifier.ImageOptions.Image = My.Resources.RENVEVIA16_Fisheye
+            FORMMDI.tb_Workspace_Magnifier.ImageOptions.Image = My.Resources.AFT16_Fisheye
         Else
             'Turn on
             FormMagnifier.MagnifierVisible = True
             FormMagnifier.TopMost = True
-            FORMMDI.tb_Workspace_Magnifier.ImageOptions.Image = My.Resources.RENVEVIA16_FisheyeChecked
+            FORMMDI.tb_Workspace_Magnifier.ImageOptions.Image = My.Resources.AFT16_FisheyeChecked
         End If
 
     End Sub
@@ -603,7 +600,7 @@ Partial Friend Class Workspace_Form
     ''' All zoom items are cleared first so at most one stays checked. A value outside the three
     ''' cases leaves none checked and the magnifier zoom unchanged.
     ''' </summary>
-    Friend Sub MagnifierZoom(ByVal ZoomLevel As RENVEVIAView_Magnifier_Form.MagnifierZoomEnum)
+    Friend Sub MagnifierZoom(ByVal ZoomLevel As AFTView_Magnifier_Form.MagnifierZoomEnum)
 
         'Uncheck all menus
         FORMMDI.tb_Workspace_Magnifier_ZoomSize100.Checked = False
@@ -612,14 +609,14 @@ Partial Friend Class Workspace_Form
 
         'Set ratio and check
         Select Case ZoomLevel
-            Case RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom100
-                FormMagnifier.MagnifierZoom = RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom100
+            Case AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom100
+                FormMagnifier.MagnifierZoom = AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom100
                 FORMMDI.tb_Workspace_Magnifier_ZoomSize100.Checked = True
-            Case RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom200
-                FormMagnifier.MagnifierZoom = RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom200
+            Case AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom200
+                FormMagnifier.MagnifierZoom = AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom200
                 FORMMDI.tb_Workspace_Magnifier_ZoomSize200.Checked = True
-            Case RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom50
-                FormMagnifier.MagnifierZoom = RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom50
+            Case AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom50
+                FormMagnifier.MagnifierZoom = AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom50
                 FORMMDI.tb_Workspace_Magnifier_ZoomSize50.Checked = True
             Case Else
 

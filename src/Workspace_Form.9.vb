@@ -27,43 +27,43 @@ Partial Class Workspace_Form
                 Select Case True
                     ' Junctions and images stay selected untouched, and their empty cases keep
                     ' them from reaching any later case.
-                    Case TypeOf ie.Current Is RENVEVIAView_Junction
-                    Case TypeOf ie.Current Is RENVEVIADiagramImage
-                    Case TypeOf ie.Current Is RENVEVIAView_Pipe
-                        Dim TempPipe As RENVEVIAView_Pipe = ie.Current
-                        TempPipe.RENVEVIASnapToGrid(DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
-                    Case TypeOf ie.Current Is RENVEVIADiagramLabel
+                    Case TypeOf ie.Current Is AFTView_Junction
+                    Case TypeOf ie.Current Is AFTDiagramImage
+                    Case TypeOf ie.Current Is AFTView_Pipe
+                        Dim TempPipe As AFTView_Pipe = ie.Current
+                        TempPipe.AFTSnapToGrid(DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+                    Case TypeOf ie.Current Is AFTDiagramLabel
                         tmpRemove.Add(ie.Current)
-                    Case TypeOf ie.Current Is RENVEVIAView_Annotation, TypeOf ie.Current Is RENVEVIAView_GraphAnnotation
-                        Dim TempAnno As RENVEVIAView_Annotation = ie.Current
+                    Case TypeOf ie.Current Is AFTView_Annotation, TypeOf ie.Current Is AFTView_GraphAnnotation
+                        Dim TempAnno As AFTView_Annotation = ie.Current
                         ' An annotation with no VRObject is skipped entirely: it is not mirrored,
                         ' not removed, and its line is not added.
-                        If TempAnno.RENVEVIAAnnotation.VRObject Is Nothing Then Continue For
-                        TempAnno.RENVEVIAAnnotation.VRObject.Location = TempAnno.Location
-                        CType(TempAnno.RENVEVIAAnnotation.VRObject, GoObject).Size = CType(TempAnno, GoObject).Size
-                        CType(TempAnno.RENVEVIAAnnotation.VRObject.Line, GoObject).Size = CType(TempAnno.Line, GoObject).Size
+                        If TempAnno.AFTAnnotation.VRObject Is Nothing Then Continue For
+                        TempAnno.AFTAnnotation.VRObject.Location = TempAnno.Location
+                        CType(TempAnno.AFTAnnotation.VRObject, GoObject).Size = CType(TempAnno, GoObject).Size
+                        CType(TempAnno.AFTAnnotation.VRObject.Line, GoObject).Size = CType(TempAnno.Line, GoObject).Size
                         ' Only end points 0 and 1 are copied, so the mirrored line always gets
                         ' just those two points.
-                        CType(TempAnno.RENVEVIAAnnotation.VRObject.Line, GoStroke).SetPoints(New PointF() {CType(TempAnno.Line, GoStroke).GetPoint(0), CType(TempAnno.Line, GoStroke).GetPoint(1)})
-                        TempAnno.RENVEVIAAnnotation.VRObject.Line.lockedalign = TempAnno.Line.lockedalign
+                        CType(TempAnno.AFTAnnotation.VRObject.Line, GoStroke).SetPoints(New PointF() {CType(TempAnno.Line, GoStroke).GetPoint(0), CType(TempAnno.Line, GoStroke).GetPoint(1)})
+                        TempAnno.AFTAnnotation.VRObject.Line.lockedalign = TempAnno.Line.lockedalign
                         If TempAnno.Selectable = False Then
                             tmpRemove.Add(TempAnno)
                             tmpRemove.Add(TempAnno.Line)
                         End If
                         ' A hidden leader line is pulled into the selection so that it follows its
                         ' annotation, and the Contains check keeps it from being added twice.
-                        If Not TempAnno.RENVEVIAAnnotation.LineShow Then
+                        If Not TempAnno.AFTAnnotation.LineShow Then
                             If Not DiagramWS.Selection.Contains(TempAnno.Line) Then tmpAdd.Add(TempAnno.Line)
                         End If
-                    Case TypeOf ie.Current Is RENVEVIADiagramAnnotationLine
+                    Case TypeOf ie.Current Is AFTDiagramAnnotationLine
                         ' A selected leader line updates its parent's mirror, copying the line's
                         ' location and size but not its end points.
-                        Dim TempAnno As RENVEVIAView_Annotation = CType(ie.Current, RENVEVIADiagramAnnotationLine).parentAnnotation
-                        If TempAnno.RENVEVIAAnnotation.VRObject Is Nothing Then Continue For
-                        TempAnno.RENVEVIAAnnotation.VRObject.Location = TempAnno.Location
-                        CType(TempAnno.RENVEVIAAnnotation.VRObject, GoObject).Size = CType(TempAnno, GoObject).Size
-                        CType(TempAnno.RENVEVIAAnnotation.VRObject.Line, GoObject).Location = CType(TempAnno.Line, GoObject).Location
-                        CType(TempAnno.RENVEVIAAnnotation.VRObject.Line, GoObject).Size = CType(TempAnno.Line, GoObject).Size
+                        Dim TempAnno As AFTView_Annotation = CType(ie.Current, AFTDiagramAnnotationLine).parentAnnotation
+                        If TempAnno.AFTAnnotation.VRObject Is Nothing Then Continue For
+                        TempAnno.AFTAnnotation.VRObject.Location = TempAnno.Location
+                        CType(TempAnno.AFTAnnotation.VRObject, GoObject).Size = CType(TempAnno, GoObject).Size
+                        CType(TempAnno.AFTAnnotation.VRObject.Line, GoObject).Location = CType(TempAnno.Line, GoObject).Location
+                        CType(TempAnno.AFTAnnotation.VRObject.Line, GoObject).Size = CType(TempAnno.Line, GoObject).Size
                 End Select
             Next
             ' Removals run before additions, so a hidden leader line that was removed with a
@@ -74,7 +74,7 @@ Partial Class Workspace_Form
             For Each bad As GoObject In tmpAdd
                 DiagramWS.Selection.Add(bad)
             Next
-            DiagramWS.RENVEVIARemoveSelectionHandles()
+            DiagramWS.AFTRemoveSelectionHandles()
             If UpdateSelections Then SelectionArraysUpdate(DiagramWS, 0)
             If UpdateStatusBar Then FORMMDI.UpdateStatusBarObjectInfo(False, False)
         Catch ex As Exception
@@ -144,14 +144,14 @@ Partial Class Workspace_Form
                 ComponentData.WorkspacePref.SnapToGrid = True
                 Workspace_Mod.SetShowGrid(True, True)
                 Workspace_Mod.SetSnapToState(True)
-                If DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
-                    DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line
+                If DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
+                    DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line
                     ComponentData.WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Line
-                ElseIf DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Orthogonal Then
-                    DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric
+                ElseIf DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Orthogonal Then
+                    DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric
                     ComponentData.WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Isometric
-                ElseIf DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line Then
-                    DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Orthogonal
+                ElseIf DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line Then
+                    DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Orthogonal
                     ComponentData.WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Orthogonal
                 End If
                 UpdateViewSettings(ComponentData.WorkspacePref, DiagramWS, Nothing, True)
@@ -166,7 +166,7 @@ Partial Class Workspace_Form
             If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Right Then ChangeISOPointIndex(1)
         End If
 
-        Dim tAn As RENVEVIAView_Annotation
+        Dim tAn As AFTView_Annotation
         ' A nudge moves one unit per key press, and Y grows downward, so Up gives Y = -1.
         If DiagramWS.Selection.Count > 0 And (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right) Then
             Dim X As Integer = 0
@@ -185,7 +185,7 @@ Partial Class Workspace_Form
             ' Only annotations and graph annotations are nudged; any other selected object stays
             ' where it is.
             For Each selectedItem As GoObject In DiagramWS.Selection
-                If TypeOf selectedItem Is RENVEVIAView_Annotation Or TypeOf selectedItem Is RENVEVIAView_GraphAnnotation Then
+                If TypeOf selectedItem Is AFTView_Annotation Or TypeOf selectedItem Is AFTView_GraphAnnotation Then
                     tAn = selectedItem
                     ' An annotation is skipped if its position or either line end would go below
                     ' zero. At X = 0, Left leaves it in place.
@@ -319,7 +319,7 @@ Partial Class Workspace_Form
     End Sub
     Friend Sub ClearWorkspaceToolStripMenuItem_Click(sender As Object, e As EventArgs)
         FORMMDI.MNU_FileNew()
-        DiagramWS.RENVEVIAClear()
+        DiagramWS.AFTClear()
     End Sub
 
     Friend Sub mnu_AlternateIconsToolStripMenuItem()

@@ -7,8 +7,6 @@ Imports Northwoods.Go
 Partial Class Workspace_Form
     Inherits System.Windows.Forms.Form
 
-    Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As IntPtr
-
 
     Friend Sub MagnifierSize(ByVal SizeLevel As AFTView_Magnifier_Form.MagnifierSizeEnum)
         ' All three checks are cleared first so exactly one ends up checked. A size not listed

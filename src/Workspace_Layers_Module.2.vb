@@ -70,15 +70,15 @@ Partial Module Workspace_Layers_Module
                 PipeObj(J).GoPipe.ColorBlend = Nothing
                 PipeObj(J).GoPipe.LayerThickness = -1
                 PipeObj(J).GoPipe.VisibleInLayer = False
-                PipeObj(J).GoPipe.RENVEVIALabel.Visible = False
-                If LayersUseSimplifiedView = True Then PipeObj(J).GoPipe.RENVEVIALabel.Visible = True
+                PipeObj(J).GoPipe.AFTLabel.Visible = False
+                If LayersUseSimplifiedView = True Then PipeObj(J).GoPipe.AFTLabel.Visible = True
             Next J
 
             For J = 1 To MaxJctIndex
                 JctObj(J).GoJunction.VisibleInLayer = False
-                JctObj(J).GoJunction.RENVEVIALabel.Visible = False
+                JctObj(J).GoJunction.AFTLabel.Visible = False
                 If LayersUseSimplifiedView = True Then
-                    JctObj(J).GoJunction.RENVEVIALabel.Visible = True
+                    JctObj(J).GoJunction.AFTLabel.Visible = True
                     JctObj(J).ImageSize = JunctionSizes(4)
                     setJctImage(JctObj(J), -1)
                 End If
@@ -92,10 +92,10 @@ Partial Module Workspace_Layers_Module
                 End If
                 ' Graph annotations need HideAnnotation/ShowAnnotation in addition to the
                 ' Visible flag.
-                If TypeOf AnnotationMgr.Item(J).GoAnnotation Is Graphics.RENVEVIAView_GraphAnnotation Then
-                    CType(AnnotationMgr.Item(J).GoAnnotation, Graphics.RENVEVIAView_GraphAnnotation).HideAnnotation()
+                If TypeOf AnnotationMgr.Item(J).GoAnnotation Is Graphics.AFTView_GraphAnnotation Then
+                    CType(AnnotationMgr.Item(J).GoAnnotation, Graphics.AFTView_GraphAnnotation).HideAnnotation()
                     If LayersUseSimplifiedView = True AndAlso AnnotationMgr.IsAnnotationShownInCurrentScenario(AnnotationMgr.Item(J)) Then
-                        CType(AnnotationMgr.Item(J).GoAnnotation, Graphics.RENVEVIAView_GraphAnnotation).ShowAnnotation()
+                        CType(AnnotationMgr.Item(J).GoAnnotation, Graphics.AFTView_GraphAnnotation).ShowAnnotation()
                     End If
                 End If
             Next
@@ -160,7 +160,7 @@ Partial Module Workspace_Layers_Module
                             If PipeObj(PipeIndex).GoPipe.LayerColor.Equals(Color.Transparent) Then
                             Else
                                 PipeObj(PipeIndex).GoPipe.VisibleInLayer = True
-                                PipeObj(PipeIndex).GoPipe.RENVEVIALabel.Visible = True
+                                PipeObj(PipeIndex).GoPipe.AFTLabel.Visible = True
                             End If
                         End If
                     ElseIf LayerSetting.ObjectType = LayerObjectTypeEnum.LayerObjectTypeJunction Then
@@ -171,7 +171,7 @@ Partial Module Workspace_Layers_Module
                             ' the outer handler.
                             JctObj(JctIndex).ImageSize = JunctionSizes(CInt(LayerSetting.Size))
                             JctObj(JctIndex).GoJunction.VisibleInLayer = True
-                            JctObj(JctIndex).GoJunction.RENVEVIALabel.Visible = True
+                            JctObj(JctIndex).GoJunction.AFTLabel.Visible = True
                             setJctImage(JctObj(JctIndex), LayerSetting.Color)
                         End If
                     ElseIf LayerSetting.ObjectType = LayerObjectTypeEnum.LayerObjectTypeAnnotation Then
@@ -182,7 +182,7 @@ Partial Module Workspace_Layers_Module
                             If NewAnnotationToSelect.ShowInAllScenarios <> SHOW_IN_NO_SCENARIOS OrElse NewAnnotationToSelect.NumScenariosShown > 0 Then
                                 If AnnotationMgr.IsAnnotationShownInCurrentScenario(NewAnnotationToSelect) Then
                                     CType(NewAnnotationToSelect.GoAnnotation, Northwoods.Go.GoObject).Visible = True
-                                    If TypeOf NewAnnotationToSelect.GoAnnotation Is Graphics.RENVEVIAView_GraphAnnotation Then CType(NewAnnotationToSelect.GoAnnotation, Graphics.RENVEVIAView_GraphAnnotation).ShowAnnotation()
+                                    If TypeOf NewAnnotationToSelect.GoAnnotation Is Graphics.AFTView_GraphAnnotation Then CType(NewAnnotationToSelect.GoAnnotation, Graphics.AFTView_GraphAnnotation).ShowAnnotation()
                                 End If
                             End If
                         Else

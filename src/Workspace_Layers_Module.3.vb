@@ -293,9 +293,6 @@ Partial Module Workspace_Layers_Module
 
     End Sub
 
-    Friend Property LBL_ScenarioComparisonLegend As GoRENVEVIALegend
-    Friend Property LBL_DesignAlertLegend As GoRENVEVIALegend
-
 
     Friend Sub PlaceTitleTextOnWorkspace()
 

@@ -42,7 +42,7 @@ Partial Module Workspace_Layers_Module
                 Dim LegendFont As Font = GlobalLayerSettings.LegendFont
                 Dim LegendFontBold As Boolean = LegendFont.Bold
 
-                Dim TxtSTR As String = CommonStrings.ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Colors"))
+                Dim TxtSTR As String = CommonStrings.ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Colors"))
                 LBL_ColorMapLegend.AddText(TxtSTR, LegendFont, True, ContentAlignment.MiddleCenter, Color.Black, Color.Empty, TextPadding)
                 If ColorMapObject.Group = OutputParamGroupEnum.paramGroupPipe Then
                     TxtSTR = PipeOutputParams(ColorMapObject.ParamID).OutputCtrlName
@@ -385,38 +385,38 @@ SkipToEndOfInsert3:
                     AllSelObjs = FORMWorkspace.DiagramWS.Selection.GetEnumerator
 
                     For Each GoObj In AllSelObjs
-                        If TypeOf GoObj Is RENVEVIAView_Pipe Then
-                            Dim RENVEVIAViewPipe As RENVEVIAView_Pipe
-                            RENVEVIAViewPipe = DirectCast(GoObj, RENVEVIAView_Pipe)
+                        If TypeOf GoObj Is AFTView_Pipe Then
+                            Dim RENVEVIAViewPipe As AFTView_Pipe
+                            RENVEVIAViewPipe = DirectCast(GoObj, AFTView_Pipe)
                             ' The Select filters only by tag and layer, and pipes, junctions and
                             ' annotations are numbered separately, so one tag can match rows of
                             ' several types. The type check below makes sure only the row for this
                             ' kind of object is made visible.
-                            For Each ThisObjRow As Workspace_Layers_DS.LayerObjectRow In WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & RENVEVIAViewPipe.RENVEVIAPipe.Number & " AND LayerID = " & WSLayerDS_Row.LayerID)
+                            For Each ThisObjRow As Workspace_Layers_DS.LayerObjectRow In WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & RENVEVIAViewPipe.AFTPipe.Number & " AND LayerID = " & WSLayerDS_Row.LayerID)
                                 'Since layers no longer unique for pipes and junctions have to set the correct type visible
                                 If ThisObjRow.LayerObjectType = LayerObjectTypeEnum.Pipe Then
                                     ThisObjRow.Visible = True
                                 End If
                             Next
-                        ElseIf TypeOf GoObj Is RENVEVIAView_Junction Or TypeOf GoObj Is RENVEVIADiagramImage Then ' Juncs/Pumps/valves 
-                            Dim RENVEVIAViewJunc As RENVEVIAView_Junction
-                            If TypeOf GoObj Is RENVEVIAView_Junction Then
-                                RENVEVIAViewJunc = DirectCast(GoObj, RENVEVIAView_Junction)
+                        ElseIf TypeOf GoObj Is AFTView_Junction Or TypeOf GoObj Is AFTDiagramImage Then ' Juncs/Pumps/valves 
+                            Dim RENVEVIAViewJunc As AFTView_Junction
+                            If TypeOf GoObj Is AFTView_Junction Then
+                                RENVEVIAViewJunc = DirectCast(GoObj, AFTView_Junction)
                             Else
                                 ' A clicked icon image belongs to its junction view, so the parent
                                 ' is used to reach the junction number.
-                                RENVEVIAViewJunc = DirectCast(CType(GoObj, RENVEVIADiagramImage).Parent, RENVEVIAView_Junction)
+                                RENVEVIAViewJunc = DirectCast(CType(GoObj, AFTDiagramImage).Parent, AFTView_Junction)
                             End If
-                            For Each ThisObjRow As Workspace_Layers_DS.LayerObjectRow In WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & RENVEVIAViewJunc.RENVEVIAJunction.Number & " AND LayerID = " & WSLayerDS_Row.LayerID)
+                            For Each ThisObjRow As Workspace_Layers_DS.LayerObjectRow In WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & RENVEVIAViewJunc.AFTJunction.Number & " AND LayerID = " & WSLayerDS_Row.LayerID)
                                 'Since layers no longer unique for pipes and junctions have to set the correct type visible
                                 If ThisObjRow.LayerObjectType = LayerObjectTypeEnum.Junction Then
                                     ThisObjRow.Visible = True
                                 End If
                             Next
-                        ElseIf TypeOf GoObj Is RENVEVIAView_Annotation Or TypeOf GoObj Is RENVEVIAView_GraphAnnotation Then
-                            Dim RENVEVIAViewAnnotation As RENVEVIAView_Annotation
-                            RENVEVIAViewAnnotation = DirectCast(GoObj, RENVEVIAView_Annotation)
-                            For Each ThisObjRow As Workspace_Layers_DS.LayerObjectRow In WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & RENVEVIAViewAnnotation.RENVEVIAAnnotation.ID & " AND LayerID = " & WSLayerDS_Row.LayerID)
+                        ElseIf TypeOf GoObj Is AFTView_Annotation Or TypeOf GoObj Is AFTView_GraphAnnotation Then
+                            Dim RENVEVIAViewAnnotation As AFTView_Annotation
+                            RENVEVIAViewAnnotation = DirectCast(GoObj, AFTView_Annotation)
+                            For Each ThisObjRow As Workspace_Layers_DS.LayerObjectRow In WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & RENVEVIAViewAnnotation.AFTAnnotation.ID & " AND LayerID = " & WSLayerDS_Row.LayerID)
                                 'Since layers no longer unique for pipes and junctions have to set the correct type visible
                                 If ThisObjRow.LayerObjectType = LayerObjectTypeEnum.Annotation Then
                                     ThisObjRow.Visible = True

@@ -436,17 +436,17 @@ Partial Module Workspace_Layers_Module
         ' these simply use unique integer #'s to identify WHICH item is selected.
         LocalListControl.BindStart()
         Select Case True
-            Case TypeOf LocalListControl Is AFTComboBox
+            Case TypeOf LocalListControl Is RENVEVIAComboBox
                 For Each dRow As Workspace_Layers_DS.LayerRow In getLayerRows(LayerCategory)
-                    DirectCast(LocalListControl, AFTComboBox).AFTListAdd(dRow.LayerName, dRow.LayerID)
+                    DirectCast(LocalListControl, RENVEVIAComboBox).RENVEVIAListAdd(dRow.LayerName, dRow.LayerID)
                 Next
-            Case TypeOf LocalListControl Is AFTListBox
+            Case TypeOf LocalListControl Is RENVEVIAListBox
                 For Each dRow As Workspace_Layers_DS.LayerRow In getLayerRows(LayerCategory)
-                    DirectCast(LocalListControl, AFTListBox).AFTListAdd(dRow.LayerName, dRow.LayerID)
+                    DirectCast(LocalListControl, RENVEVIAListBox).RENVEVIAListAdd(dRow.LayerName, dRow.LayerID)
                 Next
-            Case TypeOf LocalListControl Is AFTCheckedListBox
+            Case TypeOf LocalListControl Is RENVEVIACheckedListBox
                 For Each dRow As Workspace_Layers_DS.LayerRow In getLayerRows(LayerCategory)
-                    DirectCast(LocalListControl, AFTCheckedListBox).AFTListAdd(dRow.LayerName, dRow.LayerID)
+                    DirectCast(LocalListControl, RENVEVIACheckedListBox).RENVEVIAListAdd(dRow.LayerName, dRow.LayerID)
                 Next
         End Select
         LocalListControl.BindEnd()

@@ -7,7 +7,6 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
     ''' </summary>
     Public WithEvents BTN_CloseFlyout As Button
 
-    Friend Property CurrentLayerRow As Workspace_Layers_DS.LayerRow
     Friend Property CurrentLayerSettingRow As Workspace_Layers_DS.LayerSettingPipesJunctionsRow
     Friend Property CurrentLayerNode As DevExpress.XtraTreeList.Nodes.TreeListNode
 

@@ -20,11 +20,11 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                 tn.Visible = True
             Next
             TreeList_Pipes.Selection.Clear()
-            For Index As Integer = 0 To TempSelectSpecial_Form.LST_ShowPipes.AFTList.Count - 1
+            For Index As Integer = 0 To TempSelectSpecial_Form.LST_ShowPipes.RENVEVIAList.Count - 1
                 If TempSelectSpecial_Form.LST_ShowPipes.GetItemChecked(Index) Then
                     ' The tree node is found by its "Index" field, using the value the dialog list
                     ' stores for the item's name.
-                    Dim ThisPipeNode As DevExpress.XtraTreeList.Nodes.TreeListNode = TreeList_Pipes.FindNodeByFieldValue("Index", TempSelectSpecial_Form.LST_ShowPipes.AFTListGetValue(TempSelectSpecial_Form.LST_ShowPipes.Items(Index).Name))
+                    Dim ThisPipeNode As DevExpress.XtraTreeList.Nodes.TreeListNode = TreeList_Pipes.FindNodeByFieldValue("Index", TempSelectSpecial_Form.LST_ShowPipes.RENVEVIAListGetValue(TempSelectSpecial_Form.LST_ShowPipes.Items(Index).Name))
                     TreeList_Pipes.Selection.Add(ThisPipeNode)
                 Else
                 End If
@@ -53,11 +53,11 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
             Next
 
             TreeList_Jcts.Selection.Clear()
-            For Index As Integer = 0 To TempSelectSpecial_Form.LST_ShowJcts.AFTList.Count - 1
+            For Index As Integer = 0 To TempSelectSpecial_Form.LST_ShowJcts.RENVEVIAList.Count - 1
                 If TempSelectSpecial_Form.LST_ShowJcts.GetItemChecked(Index) Then
                     ' The tree node is found by its "Index" field, using the value the dialog list
                     ' stores for the item's name.
-                    Dim ThisJctNode As DevExpress.XtraTreeList.Nodes.TreeListNode = TreeList_Jcts.FindNodeByFieldValue("Index", TempSelectSpecial_Form.LST_ShowJcts.AFTListGetValue(TempSelectSpecial_Form.LST_ShowJcts.Items(Index).Name))
+                    Dim ThisJctNode As DevExpress.XtraTreeList.Nodes.TreeListNode = TreeList_Jcts.FindNodeByFieldValue("Index", TempSelectSpecial_Form.LST_ShowJcts.RENVEVIAListGetValue(TempSelectSpecial_Form.LST_ShowJcts.Items(Index).Name))
                     TreeList_Jcts.Selection.Add(ThisJctNode)
                 Else
                 End If
@@ -99,7 +99,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
             CMB_ThicknessUnits.BindStart()
             For Index2 = 1 To Num_Units
                 If U_PipeDiameter.UnitType(Index2).Status = UnitType_Cls.StatusValues.Active Then
-                    CMB_ThicknessUnits.AFTListAdd(U_PipeDiameter.UnitType(Index2).AlternateUnit, U_PipeDiameter.UnitType(Index2).Name, Index2)
+                    CMB_ThicknessUnits.RENVEVIAListAdd(U_PipeDiameter.UnitType(Index2).AlternateUnit, U_PipeDiameter.UnitType(Index2).Name, Index2)
                 End If
             Next
             U_PipeDiameter = Nothing

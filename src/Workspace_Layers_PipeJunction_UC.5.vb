@@ -292,7 +292,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                 Dim c As System.Drawing.Color = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).RevertDefaultColor
                 ' A type with no revert colour (Color.Empty) falls back to its built-in default
                 ' colour.
-                If c = Color.Empty Then c = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).AFTDefaultColor
+                If c = Color.Empty Then c = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).RENVEVIADefaultColor
                 If n.IsSelected Then
                     n.SetValue(cl_JctColor, c)   'use default color
                     n.SetValue(cl_JctSize, tbr_JctSizeHeader.Value)
@@ -344,7 +344,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         If Not LoadFlag Then
             For Each n As TreeListNode In TreeList_Jcts.Nodes
                 Dim IntJctTag As Integer = n.GetValue(cl_JctTag)
-                Dim c As System.Drawing.Color = ToolboxData(JctObj(JctIndexFromTag(IntJctTag)).JctType).AFTDefaultColor
+                Dim c As System.Drawing.Color = ToolboxData(JctObj(JctIndexFromTag(IntJctTag)).JctType).RENVEVIADefaultColor
                 If n.IsSelected Then
                     n.SetValue(cl_JctColor, c)
                     n.SetValue(cl_JctSize, tbr_JctSizeHeader.Value)

@@ -135,7 +135,7 @@ Partial Class Workspace_Layers_PipeJunction_UC
         Me.BTN_SelectJcts_All = New System.Windows.Forms.Button()
         Me.BTN_SelectJcts_None = New System.Windows.Forms.Button()
         Me.BTN_SelectJcts_Invert = New System.Windows.Forms.Button()
-        Me.tab_PipesAndJunctions = New CodeBase.AFTTabPage()
+        Me.tab_PipesAndJunctions = New CodeBase.RENVEVIATabPage()
         Me.pnl_PipesAndJcts = New System.Windows.Forms.Panel()
         Me.pnl_Cat2 = New System.Windows.Forms.Panel()
         Me.pnl_Labels = New System.Windows.Forms.Panel()

@@ -74,14 +74,6 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
     Private LoadFlag As Boolean
 
     ''' <summary>
-    ''' Auto-implemented properties start as Nothing. Any use of the current layer row, setting row
-    ''' or node before one is assigned must check for Nothing.
-    ''' </summary>
-    Private Property CurrentLayerRow As Workspace_Layers_DS.LayerRow
-    Private Property CurrentLayerSettingRow As Workspace_Layers_DS.LayerSettingPipesJunctionsRow
-    Private Property CurrentLayerNode As TreeListNode
-
-    ''' <summary>
     ''' Starts as Nothing, so any read must allow for there being no node.
     ''' </summary>
     Private hovernode As TreeListNode

@@ -156,7 +156,7 @@ Partial Public Class Workspace_Layers_UC
 
             ' The node's name is shown under the prompt, so the user can see what is being
             ' deleted.
-            Dim answer = MsgBox(deleteLayerText & vbCrLf & vbCrLf & TreeList_Layer.FocusedNode.GetValue(cl_Layer), MsgBoxStyle.YesNo, RENVEVIAAppName)
+            Dim answer = MsgBox(deleteLayerText & vbCrLf & vbCrLf & TreeList_Layer.FocusedNode.GetValue(cl_Layer), MsgBoxStyle.YesNo, AFTAppName)
             If answer = MsgBoxResult.Yes Then
                 ' Top-level nodes are never deleted, even after the user answers Yes.
                 If TreeList_Layer.FocusedNode.Level >= 1 Then

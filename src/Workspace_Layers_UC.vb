@@ -29,11 +29,6 @@ Partial Public Class Workspace_Layers_UC
 
 #Region " Public Properties & Variables "
     ''' <summary>
-    ''' This auto-implemented property starts as Nothing. Code reading the row's columns must handle
-    ''' the case where no layer row has been set yet.
-    ''' </summary>
-    Property CurrentLayerRow As Workspace_Layers_DS.LayerRow
-    ''' <summary>
     ''' A class-level Dim is Private. This node reference is Nothing until assigned, so using it as
     ''' a parent for new nodes needs it set first.
     ''' </summary>

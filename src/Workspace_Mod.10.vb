@@ -98,7 +98,7 @@ Partial Module Workspace_Mod
                 If lstStringArray.Last.Length > 1 Then
                     ' Only two-column rows whose trimmed value reads Unspecified get the red
                     ' markup. Under Option Compare Text this comparison ignores case as well.
-                    If ToUpperRENVEVIA(lstStringArray.Last()(1).Trim()) = "UNSPECIFIED" Then
+                    If ToUpperAFT(lstStringArray.Last()(1).Trim()) = "UNSPECIFIED" Then
                         lstStringArray.Last()(1) = "<div style=""color:red"">Unspecified</div>"
                     End If
                 End If
@@ -181,7 +181,7 @@ Partial Module Workspace_Mod
             ' Same splitting and tagging rules as FillPopupJctData.
             If usetags Then
                 If lstStringArray.Last.Length > 1 Then
-                    If ToUpperRENVEVIA(lstStringArray.Last()(1).Trim()) = "UNSPECIFIED" Then
+                    If ToUpperAFT(lstStringArray.Last()(1).Trim()) = "UNSPECIFIED" Then
                         lstStringArray.Last()(1) = "<div style=""color:red"">Unspecified</div>"
                     End If
                 End If

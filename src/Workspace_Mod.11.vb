@@ -65,7 +65,7 @@ Partial Module Workspace_Mod
     ''' </summary>
     ''' <param name="Combo">The combo control to which the project fluids will be added.</param>
     ''' <remarks>Called from FormInputs_Mod and VisCalc_Mod</remarks>
-    Friend Sub Load_ProjectFluids(ByVal Combo As AFTComboBox)
+    Friend Sub Load_ProjectFluids(ByVal Combo As RENVEVIAComboBox)
 
         'Anytime there is a branch into mixture editor where mixture was added to SystemData.ProjectFluids, need 
         'to come back here (when closing mixture calculator) to reset the value downstream
@@ -80,7 +80,7 @@ Partial Module Workspace_Mod
                 Case ConnectionEnum.Access, ConnectionEnum.SQLServer
                     If SystemData.NumberOfProjectFluids = 1 Then
                         If Not EmptyString(SystemData.ProjectFluid(1).FluidName) Then
-                            .AFTListAdd(SystemData.ProjectFluid(1).FluidName, -1)
+                            .RENVEVIAListAdd(SystemData.ProjectFluid(1).FluidName, -1)
                         End If
                     End If
                 Case ConnectionEnum.JSON, ConnectionEnum.JSON_API
@@ -88,9 +88,9 @@ Partial Module Workspace_Mod
                     ' The " (mixture)" suffix is only in the displayed text.
                     For f = 1 To SystemData.NumberOfProjectFluids
                         If SystemData.ProjectFluid(f).CPMixtureNumber = 0 Then
-                            .AFTListAdd(SystemData.ProjectFluid(f).FluidName, f)
+                            .RENVEVIAListAdd(SystemData.ProjectFluid(f).FluidName, f)
                         Else
-                            .AFTListAdd(SystemData.ProjectFluid(f).FluidName & " (mixture)", f)
+                            .RENVEVIAListAdd(SystemData.ProjectFluid(f).FluidName & " (mixture)", f)
                         End If
                     Next f
             End Select
@@ -98,7 +98,7 @@ Partial Module Workspace_Mod
         End With
 
         'Select first item in the list
-        If SystemData.NumberOfProjectFluids > 0 And Combo.AFTList.Count > 0 Then
+        If SystemData.NumberOfProjectFluids > 0 And Combo.RENVEVIAList.Count > 0 Then
             ' Other database sources leave the list empty, and nothing is selected.
             Combo.SelectedItem = 0
         End If

@@ -63,15 +63,15 @@ Partial Module Workspace_Mod
     ''' button's UserData is its 1-based position. For example, 3 undo sets give buttons 1, 2 and 3
     ''' with texts Names(0) to Names(2).
     ''' </summary>
-    Friend Sub LoadUndoRedoMenus(ByVal UndoButton As RENVEVIABarButtonItem,
+    Friend Sub LoadUndoRedoMenus(ByVal UndoButton As AFTBarButtonItem,
                                           ByVal UndoMenu As PopupMenu,
-                                          ByVal RedoButton As RENVEVIABarButtonItem,
+                                          ByVal RedoButton As AFTBarButtonItem,
                                           ByVal RedoMenu As PopupMenu,
                                           ByVal StackArchetype As UndoRedoMgr.actionListArchetypeEnum)
 
         Dim Count As Integer
         Dim Names As List(Of String)
-        Dim Button As RENVEVIABarButtonItem
+        Dim Button As AFTBarButtonItem
 
         If UndoRedoManager.NumUndoSets(StackArchetype) > 0 Then
             UndoButton.Enabled = True
@@ -88,7 +88,7 @@ Partial Module Workspace_Mod
                 Names = UndoRedoManager.GetAllActionSetsText(StackArchetype, UndoRedoMgr.actionListEnum.actionListUndo)
                 ' This assumes GetAllActionSetsText returns at least NumUndoSets entries.
                 For Count = 1 To UndoRedoManager.NumUndoSets(StackArchetype)
-                    Button = New RENVEVIABarButtonItem
+                    Button = New AFTBarButtonItem
                     Button.Text = Names.Item(Count - 1)
                     Button.UserData = Count
                     ' Only the sizing and workspace archetypes get a click handler. Buttons for
@@ -113,7 +113,7 @@ Partial Module Workspace_Mod
                 .ClearLinks()
                 Names = UndoRedoManager.GetAllActionSetsText(StackArchetype, UndoRedoMgr.actionListEnum.actionListRedo)
                 For Count = 1 To UndoRedoManager.NumRedoSets(StackArchetype)
-                    Button = New RENVEVIABarButtonItem
+                    Button = New AFTBarButtonItem
                     Button.Text = Names.Item(Count - 1)
                     Button.UserData = Count
                     If StackArchetype = UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing Then AddHandler Button.ItemClick, AddressOf FORMSizingPanel.MNU_Redo_SubItemClick
@@ -280,7 +280,7 @@ Partial Module Workspace_Mod
             If Action < 0 Then
                 PipeObj(i).GoPipe.RemoveSegment(Math.Abs(Action), vw)
             End If
-            PipeObj(i).GoPipe.RENVEVIASnapToGrid(vw, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+            PipeObj(i).GoPipe.AFTSnapToGrid(vw, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
             PipeObj(i).GoPipe.RealLink.AddSelectionHandles(vw.Selection, PipeObj(i).GoPipe)
             PipeObj(i).WSLabelDefaultLocation = True
             PipeObj(i).UpdateLabel(True)

@@ -11,7 +11,7 @@ Partial Module Workspace_Mod
     ''' Copies the selected junctions, pipes and annotations, shifted into free space, and selects
     ''' the copies. DupFailed is set when a limit is exceeded or an error is handled.
     ''' </summary>
-    Public Sub WorkspaceDup(Diagram As RENVEVIADiagram, Optional ByRef DupSpecial As Boolean = False, Optional ByRef DupIncrement As Integer = 0, Optional ByRef DupFailed As Boolean = False, Optional CopyLayerStyle As Boolean = True)
+    Public Sub WorkspaceDup(Diagram As AFTDiagram, Optional ByRef DupSpecial As Boolean = False, Optional ByRef DupIncrement As Integer = 0, Optional ByRef DupFailed As Boolean = False, Optional CopyLayerStyle As Boolean = True)
         Dim oldJctNums() As Integer
         Dim oldPipeNums() As Integer
         Dim createResult As Integer
@@ -31,7 +31,7 @@ Partial Module Workspace_Mod
         If GlobalDeclarations.EXE_Mode Then On Error GoTo L0
 
         Dim boundsAll As RectangleF
-        Dim selBounds As Workspace_Mod.RENVEVIABounds
+        Dim selBounds As Workspace_Mod.AFTBounds
         Dim availRect As RectangleF
         Dim shiftX, shiftY As Single
         Dim centerPt As PointF
@@ -61,12 +61,12 @@ Partial Module Workspace_Mod
 
         ' Bounds are taken before any copy exists, so the free space is found beside the original
         ' selection only.
-        Diagram.RENVEVIABoundsCompute(True)
-        boundsAll = Diagram.RENVEVIABoundsAll
-        selBounds = Diagram.RENVEVIABoundsSelectedAll
+        Diagram.AFTBoundsCompute(True)
+        boundsAll = Diagram.AFTBoundsAll
+        selBounds = Diagram.AFTBoundsSelectedAll
         ' The shift is the offset from the selection's top-left to the free rectangle's top-left.
         ' Every copied point moves by this same amount.
-        availRect = Diagram.RENVEVIAGetAvailableRectangle(selBounds, New PointF(selBounds.Right, selBounds.bottom))
+        availRect = Diagram.AFTGetAvailableRectangle(selBounds, New PointF(selBounds.Right, selBounds.bottom))
         shiftX = availRect.X - selBounds.Left
         shiftY = availRect.Y - selBounds.Top
 
@@ -208,7 +208,7 @@ Partial Module Workspace_Mod
                 Next ptIdx
                 GlobalDeclarations.PipeObj(GlobalDeclarations.MaxPipeIndex).GoPipe.RealLink.SetPoints(points)
                 Diagram.Document.Add(GlobalDeclarations.PipeObj(GlobalDeclarations.MaxPipeIndex).GoPipe)
-                GlobalDeclarations.PipeObj(GlobalDeclarations.MaxPipeIndex).GoPipe.RENVEVIAPipe = GlobalDeclarations.PipeObj(GlobalDeclarations.MaxPipeIndex)
+                GlobalDeclarations.PipeObj(GlobalDeclarations.MaxPipeIndex).GoPipe.AFTPipe = GlobalDeclarations.PipeObj(GlobalDeclarations.MaxPipeIndex)
                 GlobalDeclarations.PipeObj(pipeIdx).Selected = False
                 GlobalDeclarations.PipeObj(GlobalDeclarations.MaxPipeIndex).Selected = True
                 Diagram.Selection.Add(GlobalDeclarations.PipeObj(GlobalDeclarations.MaxPipeIndex).GoPipe)
@@ -230,7 +230,7 @@ Partial Module Workspace_Mod
         Dim linePt As PointF
         If GlobalDeclarations.SelectedObjs.NumSelectedAnnotations() > 0 Then
             For idx = 1 To GlobalDeclarations.SelectedObjs.NumSelectedAnnotations()
-                newAnnot = ComponentData.AnnotationMgr.CreateNew(New RENVEVIAView_Annotation())
+                newAnnot = ComponentData.AnnotationMgr.CreateNew(New AFTView_Annotation())
                 ComponentData.AnnotationMgr(GlobalDeclarations.SelectedObjs.GetSelectedAnnotation(idx)).Selected = False
                 With newAnnot
                     .CopyMeFrom(ComponentData.AnnotationMgr(GlobalDeclarations.SelectedObjs.GetSelectedAnnotation(idx)))
@@ -255,8 +255,8 @@ Partial Module Workspace_Mod
         ' Rebuilds the selection arrays from the diagram, which now holds only the copies.
         GlobalDeclarations.FORMWorkspace.SelectionArraysUpdate(Diagram, 0)
         centerPt = New PointF(0, 0)
-        centerPt.X = boundsAll.Right + 32.0F + (Diagram.RENVEVIABoundsSelectedAll.Right - Diagram.RENVEVIABoundsSelectedAll.Left) / 2.0F
-        centerPt.Y = (Diagram.RENVEVIABoundsSelectedAll.bottom - Diagram.RENVEVIABoundsSelectedAll.Top) / 2.0F
+        centerPt.X = boundsAll.Right + 32.0F + (Diagram.AFTBoundsSelectedAll.Right - Diagram.AFTBoundsSelectedAll.Left) / 2.0F
+        centerPt.Y = (Diagram.AFTBoundsSelectedAll.bottom - Diagram.AFTBoundsSelectedAll.Top) / 2.0F
 
         ' Copies occupy the last slots, so MaxJctIndex minus the selected count is the index just
         ' before the first copy. For example, 50 - 5 = 45, with copies at 46 to 50. This needs the

@@ -10,7 +10,7 @@ Imports DevExpress.Utils.Drawing
 Imports DevExpress.XtraCharts
 Imports DevExpress.XtraSpreadsheet.Model
 Imports C1.Win.C1FlexGrid.Classic
-Imports JoinPipes
+Imports CodeBase.JoinPipes
 Imports DevExpress.XtraEditors
 Partial Module Workspace_Mod
 

@@ -171,14 +171,14 @@ Partial Module Workspace_Mod
         Cursor.Current = Cursors.WaitCursor
         ScaleFlipWorkspace = False
         If (Selected) Then
-            GlobalDeclarations.FORMWorkspace.DiagramWS.RENVEVIABoundsCompute(True)
+            GlobalDeclarations.FORMWorkspace.DiagramWS.AFTBoundsCompute(True)
         Else
-            GlobalDeclarations.FORMWorkspace.DiagramWS.RENVEVIABoundsCompute(False)
+            GlobalDeclarations.FORMWorkspace.DiagramWS.AFTBoundsCompute(False)
         End If
-        P1.Y = GlobalDeclarations.FORMWorkspace.DiagramWS.RENVEVIABoundsSelectedAllAlign.bottom
-        P1.X = GlobalDeclarations.FORMWorkspace.DiagramWS.RENVEVIABoundsSelectedAllAlign.Left
-        XBot = GlobalDeclarations.FORMWorkspace.DiagramWS.RENVEVIABoundsSelectedAllAlign.Right
-        YTop = GlobalDeclarations.FORMWorkspace.DiagramWS.RENVEVIABoundsSelectedAllAlign.Top
+        P1.Y = GlobalDeclarations.FORMWorkspace.DiagramWS.AFTBoundsSelectedAllAlign.bottom
+        P1.X = GlobalDeclarations.FORMWorkspace.DiagramWS.AFTBoundsSelectedAllAlign.Left
+        XBot = GlobalDeclarations.FORMWorkspace.DiagramWS.AFTBoundsSelectedAllAlign.Right
+        YTop = GlobalDeclarations.FORMWorkspace.DiagramWS.AFTBoundsSelectedAllAlign.Top
         If ScaleFactor > 1 And ActionFlag = 0 And SuppressWarnings = False Then
             ConfirmMessage = ""
             If Not (String.IsNullOrEmpty(ConfirmMessage)) Then
@@ -424,7 +424,7 @@ Partial Module Workspace_Mod
         ' the remaining clean-up is skipped.
         If (GlobalDeclarations.EXE_Mode) Then On Error Resume Next
         Dim Index As Integer
-        GlobalDeclarations.FORMWorkspace.DiagramWS.RENVEVIAClear()
+        GlobalDeclarations.FORMWorkspace.DiagramWS.AFTClear()
         'to clear the highlighting, we need to first make the graph enabled
         GlobalDeclarations.FORMGraph.GRA_Data.Enabled = True
 

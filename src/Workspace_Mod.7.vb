@@ -515,7 +515,7 @@ Partial Module Workspace_Mod
             On Error Resume Next
         End If
 
-        FORMWorkspace.DiagramWS.RENVEVIAPageConfiguration.ShowPages = False
+        FORMWorkspace.DiagramWS.AFTPageConfiguration.ShowPages = False
         FORMWorkspace.DiagramWS.ResetPrintArea(True)
 
         ProjectName = "Untitled"
@@ -558,7 +558,7 @@ Partial Module Workspace_Mod
 
         ' For example, with no prerelease and ProjectName "Untitled", the caption is the app name
         ' followed by " - Untitled".
-        FORMMDI.Text = RENVEVIAAppName & If(IsPrerelease, " " & PrereleaseTag, "") & " - " & ProjectName
+        FORMMDI.Text = AFTAppName & If(IsPrerelease, " " & PrereleaseTag, "") & " - " & ProjectName
 
     End Sub
 

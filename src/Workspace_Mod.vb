@@ -21,7 +21,7 @@ Partial Module Workspace_Mod
     Friend DragBitMapTop As Integer
     Friend DragBitMapLeft As Integer
     Friend IconFormXpand As Boolean
-    Friend WorkspacePrePasteObject As AFTView_PrePaste
+    Friend WorkspacePrePasteObject As RENVEVIAView_PrePaste
     Private dummyPref As ComponentData.WorkspaceInfo
     Friend LastCopySelectionBounds As New AFTBounds
     Friend ClipStringBounds As New AFTBounds
@@ -40,7 +40,7 @@ Partial Module Workspace_Mod
     Dim SavedSelectedPipesNonVolatile As New SortedList(Of Integer, Integer)()
     Dim SavedSelectedJctsNonVolatile As New SortedList(Of Integer, Integer)()
     Dim SavedSelectedAnnotationsNonVolatile As New List(Of Integer)()
-    Friend JunctionImages As New AFTJunctionImages()
+    Friend JunctionImages As New RENVEVIAJunctionImages()
 
     Public DuplicateSpecial_CopyLayerStyle As Boolean = False
     Public Function GetRotation(ByVal rotation As Integer) As Integer

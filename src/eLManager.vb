@@ -97,7 +97,7 @@ Partial Friend Class eLManager
 
 	Private Sub NSLExample_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-		btnCheckoutHelp.Image = My.Resources.renvevia16_Help
+		btnCheckoutHelp.Image = My.Resources.aft16_Help
 		Application.DoEvents()
 
 		' The default layout hides checkout controls and moves the grid up into the checkout
@@ -177,7 +177,7 @@ Partial Friend Class eLManager
 			Else
 				'show all stuff
 				Me.ClientSize = New Size(Me.pnlMain.Width, Me.pnlMain.Height)
-				Dim Apps As String = elRENVEVIAAppsRunning()
+				Dim Apps As String = elAFTAppsRunning()
 				' End stops the application at once, so the manager never runs while these
 				' applications are open.
 				If Apps <> "" Then
@@ -187,7 +187,7 @@ Partial Friend Class eLManager
 
 			End If
 			If FormUsage = FormUsageEnum.ActivateFresh Then
-				Me.Text = "Activate " & RENVEVIAAppNameVer & " eLicense"
+				Me.Text = "Activate " & AFTAppNameVer & " eLicense"
 			ElseIf My.Application.Info.ProductName.Contains("eLicense") Then
 				Me.Text = My.Application.Info.ProductName & " v" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor
 			Else

@@ -1,6 +1,4 @@
 Partial Module elMod
-	Friend oShafer As Shafer
-	Friend ShaferError As Integer
 
 	''' <summary>
 	''' Rebuilds both tables from scratch: elFeatures lists every product for the licence type, and

@@ -3,7 +3,7 @@ Partial Module elMod
     Public Sub FeatureError(ByVal sFeatureNum As String, ByVal sError As String)
         Try
             If LastFeatureError <> sError And LastFeatureErrorNum <> sFeatureNum Then
-                oRalvevex.Exception(LicenseCodeComputerUser, sFeatureNum, sError)
+                oShafer.Exception(LicenseCodeComputerUser, sFeatureNum, sError)
             End If
             LastFeatureError = sError
             LastFeatureErrorNum = sFeatureNum
@@ -18,7 +18,7 @@ Partial Module elMod
         Dim iNumLicenses As Integer
         Dim featStatus As Integer
         For Each FeatureItem As Feature In elFeatures.Values
-            featStatus = oRalvevex.GetFeatureStatus(FeatureItem.Code, iNumLicenses)
+            featStatus = oShafer.GetFeatureStatus(FeatureItem.Code, iNumLicenses)
             If iNumLicenses > 0 Then
                 Return True
             End If
@@ -30,7 +30,7 @@ Partial Module elMod
         Dim iNumLicenses As Integer
         Dim featStatus As Integer
         For Each FeatureItem As Feature In elFeaturesCurrent.Values
-            featStatus = oRalvevex.GetFeatureStatus(FeatureItem.Code, iNumLicenses)
+            featStatus = oShafer.GetFeatureStatus(FeatureItem.Code, iNumLicenses)
             If iNumLicenses > 0 Then
                 Return True
             End If
@@ -42,15 +42,15 @@ Partial Module elMod
         Dim iMsgEXIT As Integer
         Dim numLic As Integer
         If elLicenseStandalone Then
-            iMsgEXIT = oRalvevex.GetFeatureStatus(ModuleNumber, numLic)
+            iMsgEXIT = oShafer.GetFeatureStatus(ModuleNumber, numLic)
             If iMsgEXIT <> 0 Then
-                Dim st As Ralvevex.ErrorCodes
-                st = RalvevexError
-                iMsgEXIT = Ralvevex.GetErrorMessage(iMsgEXIT, errmsg)
+                Dim st As Shafer.ErrorCodes
+                st = ShaferError
+                iMsgEXIT = Shafer.GetErrorMessage(iMsgEXIT, errmsg)
                 errmsg = errmsg.Replace("NSL", " ") & "  " & elFeatures.Item(ModuleNumber).Name & " (" & ModuleNumber & ")"
                 Return False
             Else
-                If numLic <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+                If numLic <> Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
                     errmsg = elGetFeatureStatus(numLic)
                     errmsg = errmsg.Replace("NSL", " ") & "  " & elFeatures.Item(ModuleNumber).Name & " (" & ModuleNumber & ")"
                     Return False
@@ -60,15 +60,15 @@ Partial Module elMod
                 End If
             End If
         Else
-            iMsgEXIT = oRalvevex.CheckoutFloatingFeature(elLicenseCode, ModuleNumber, numLic)
+            iMsgEXIT = oShafer.CheckoutFloatingFeature(elLicenseCode, ModuleNumber, numLic)
             If iMsgEXIT <> 0 Then
-                Dim st As Ralvevex.ErrorCodes
-                st = RalvevexError
-                iMsgEXIT = Ralvevex.GetErrorMessage(iMsgEXIT, errmsg)
+                Dim st As Shafer.ErrorCodes
+                st = ShaferError
+                iMsgEXIT = Shafer.GetErrorMessage(iMsgEXIT, errmsg)
                 errmsg = errmsg.Replace("NSL", " ") & "  " & elFeatures.Item(ModuleNumber).Name & " (" & ModuleNumber & ")"
                 Return False
             Else
-                If numLic <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+                If numLic <> Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
                     errmsg = elGetFeatureStatus(numLic)
                     errmsg = errmsg.Replace("NSL", " ") & "  " & elFeatures.Item(ModuleNumber).Name & " (" & ModuleNumber & ")"
                     Return False
@@ -81,13 +81,13 @@ Partial Module elMod
     End Function
 
     Public Function CheckinFeature(ByVal ModuleNumber As String, ByVal errmsg As String) As Boolean
-        Dim iMsgEXIT As Integer = oRalvevex.CheckinFloatingFeature(elLicenseCode, ModuleNumber)
+        Dim iMsgEXIT As Integer = oShafer.CheckinFloatingFeature(elLicenseCode, ModuleNumber)
         Dim numLic As Integer
         If iMsgEXIT <> 0 Then
             Dim sError As String = ""
-            Dim st As Ralvevex.ErrorCodes
-            st = RalvevexError
-            iMsgEXIT = Ralvevex.GetErrorMessage(iMsgEXIT, errmsg)
+            Dim st As Shafer.ErrorCodes
+            st = ShaferError
+            iMsgEXIT = Shafer.GetErrorMessage(iMsgEXIT, errmsg)
             Return False
         Else
             If numLic <> 1 Then
@@ -141,21 +141,21 @@ Partial Module elMod
     End Function
 
 
-    Friend Function elGetFeatureStatus(fs As Ralvevex.FEATSTATUS) As String
+    Friend Function elGetFeatureStatus(fs As Shafer.FEATSTATUS) As String
         Select Case fs
-            Case Ralvevex.FEATSTATUS.FEATSTATUS_AUTH
+            Case Shafer.FEATSTATUS.FEATSTATUS_AUTH
                 Return "Authorized"
-            Case Ralvevex.FEATSTATUS.FEATSTATUS_DENIED
+            Case Shafer.FEATSTATUS.FEATSTATUS_DENIED
                 Return "No Seats Available"
-            Case Ralvevex.FEATSTATUS.FEATSTATUS_ERROR
+            Case Shafer.FEATSTATUS.FEATSTATUS_ERROR
                 Return "Unknown Error"
-            Case Ralvevex.FEATSTATUS.FEATSTATUS_EXPIRED
+            Case Shafer.FEATSTATUS.FEATSTATUS_EXPIRED
                 Return "Not Available"
-            Case Ralvevex.FEATSTATUS.FEATSTATUS_UNAUTH
+            Case Shafer.FEATSTATUS.FEATSTATUS_UNAUTH
                 Return "Not Authorized"
-            Case Ralvevex.FEATSTATUS.FEATSTATUS_UNKNOWN
+            Case Shafer.FEATSTATUS.FEATSTATUS_UNKNOWN
                 Return "Unknown"
-            Case Ralvevex.FEATSTATUS.FEATSTATUS_UNSET
+            Case Shafer.FEATSTATUS.FEATSTATUS_UNSET
                 Return "Not Set"
             Case Else
                 Return "Unknown"
@@ -197,17 +197,17 @@ Partial Module elMod
                         Else
                             For Each FeatureItem As String In elFeaturesCurrent.Keys
                                 Try
-                                    RalvevexError = oRalvevex.CheckinFloatingFeature(elLicenseCode, FeatureItem)
+                                    ShaferError = oShafer.CheckinFloatingFeature(elLicenseCode, FeatureItem)
                                     If CUInt(elFeatures.Item(FeatureItem).TXNID) > 0 Then
                                         FeatureEnded(FeatureItem)
                                     End If
 
-                                    If RalvevexError Then
-                                        If RalvevexError <> Ralvevex.ErrorCodes.NSAERROR_NSA_IS_ALREADY_RUNNING Then
+                                    If ShaferError Then
+                                        If ShaferError <> Shafer.ErrorCodes.NSAERROR_NSA_IS_ALREADY_RUNNING Then
                                             Dim sError As String = ""
-                                            Dim st As Ralvevex.ErrorCodes
-                                            st = RalvevexError
-                                            Ralvevex.GetErrorMessage(st, sError)
+                                            Dim st As Shafer.ErrorCodes
+                                            st = ShaferError
+                                            Shafer.GetErrorMessage(st, sError)
                                             If eleLicenseReturnDelay > 0 Then
                                                 MsgBox("eLicense error: " & sError, MsgBoxStyle.OkOnly, AppName)
                                             End If
@@ -219,13 +219,13 @@ Partial Module elMod
                             Next
                             If IsAnyFeatueCheckedOut() Then
                             Else
-                                RalvevexError = oRalvevex.ReturnLicense(elLicenseCode)
-                                If RalvevexError <> 0 Then
-                                    If RalvevexError <> Ralvevex.ErrorCodes.NSAERROR_NSA_IS_ALREADY_RUNNING Then
+                                ShaferError = oShafer.ReturnLicense(elLicenseCode)
+                                If ShaferError <> 0 Then
+                                    If ShaferError <> Shafer.ErrorCodes.NSAERROR_NSA_IS_ALREADY_RUNNING Then
                                         Dim sError As String = ""
-                                        Dim st As Ralvevex.ErrorCodes
-                                        st = RalvevexError
-                                        Ralvevex.GetErrorMessage(st, sError)
+                                        Dim st As Shafer.ErrorCodes
+                                        st = ShaferError
+                                        Shafer.GetErrorMessage(st, sError)
                                         If eleLicenseReturnDelay > 0 Then
                                             MsgBox("eLicense error: " & sError, MsgBoxStyle.OkOnly, AppName)
                                         End If
@@ -238,13 +238,13 @@ Partial Module elMod
                 End If
             End If
         End If
-        RalvevexError = oRalvevex.ApplicationEndNSL()
-        If RalvevexError <> 0 Then
-            If RalvevexError <> Ralvevex.ErrorCodes.NSAERROR_NSA_IS_ALREADY_RUNNING Then
+        ShaferError = oShafer.ApplicationEndNSL()
+        If ShaferError <> 0 Then
+            If ShaferError <> Shafer.ErrorCodes.NSAERROR_NSA_IS_ALREADY_RUNNING Then
                 Dim sError As String = ""
-                Dim st As Ralvevex.ErrorCodes
-                st = RalvevexError
-                Ralvevex.GetErrorMessage(st, sError)
+                Dim st As Shafer.ErrorCodes
+                st = ShaferError
+                Shafer.GetErrorMessage(st, sError)
                 If eleLicenseReturnDelay > 0 Then
                     MsgBox("eLicense error: " & sError, MsgBoxStyle.OkOnly, AppName)
                 End If
@@ -265,33 +265,33 @@ Partial Module elMod
             Return False
         End If
         Dim LicStat As Integer = 0
-        RalvevexError = oRalvevex.NSLTestInternetConnection()
-        If RalvevexError Then
-            Dim st As Ralvevex.ErrorCodes
-            st = RalvevexError
-            errmsg = "Error: " & RalvevexError & " " & errmsg
+        ShaferError = oShafer.NSLTestInternetConnection()
+        If ShaferError Then
+            Dim st As Shafer.ErrorCodes
+            st = ShaferError
+            errmsg = "Error: " & ShaferError & " " & errmsg
             Return False
         Else
             If Not String.IsNullOrEmpty(elRegistraionString) Then
-                RalvevexError = oRalvevex.GetLicense(elLicenseCode, elRegistraionString)
+                ShaferError = oShafer.GetLicense(elLicenseCode, elRegistraionString)
             Else
                 errmsg = "Missing Registration Information"
                 Return False
             End If
-            If RalvevexError <> 0 Then
-                Dim st As Ralvevex.ErrorCodes
-                st = RalvevexError
-                Ralvevex.GetErrorMessage(st, errmsg)
+            If ShaferError <> 0 Then
+                Dim st As Shafer.ErrorCodes
+                st = ShaferError
+                Shafer.GetErrorMessage(st, errmsg)
                 Return False
             Else
-                RalvevexError = oRalvevex.GetLicenseStatus(LicStat)
-                If RalvevexError <> 0 Then
-                    Dim st As Ralvevex.ErrorCodes
-                    st = RalvevexError
-                    Ralvevex.GetErrorMessage(st, errmsg)
+                ShaferError = oShafer.GetLicenseStatus(LicStat)
+                If ShaferError <> 0 Then
+                    Dim st As Shafer.ErrorCodes
+                    st = ShaferError
+                    Shafer.GetErrorMessage(st, errmsg)
                     Return False
                 Else
-                    errmsg = CType(LicStat, Ralvevex.LicenseStatus).ToString
+                    errmsg = CType(LicStat, Shafer.LicenseStatus).ToString
                     Return True
                 End If
 
@@ -311,9 +311,9 @@ Partial Module elMod
             elFeatureCode = "S" & Format(GetAppNumber(featureCode), "00")
             elLicenseCode = "DEMO_LICENSE_CODE_PLACEHOLDER"
             elRegistraionString = "<clientinfo><LicenseCode>" & elLicenseCode & "</LicenseCode></clientinfo>"
-            Dim SS As Ralvevex.LicenseStatus
+            Dim SS As Shafer.LicenseStatus
             elCheckLicenseStatus(SS, errmsg)
-            Dim rc As Integer = oRalvevex.GetLicense(elLicenseCode, elRegistraionString)
+            Dim rc As Integer = oShafer.GetLicense(elLicenseCode, elRegistraionString)
             elCheckLicenseStatus(SS, errmsg)
             elDLLInitialized = True
             ProtectionMode = protectmodeEnum.protectmodeELicense
@@ -324,15 +324,15 @@ Partial Module elMod
 
     Friend Sub elDemoDeactivate()
         elDemoFeatureEnded(elFeatureCode)
-        RalvevexError = oRalvevex.ReturnLicense(elLicenseCode)
-        RalvevexError = oRalvevex.ApplicationEndNSL()
+        ShaferError = oShafer.ReturnLicense(elLicenseCode)
+        ShaferError = oShafer.ApplicationEndNSL()
     End Sub
 
     Public Sub elDemoFeatureStarted(ByVal sFeatureNum As String)
         Try
             Dim IsFirstFeature As Boolean = elDemoTransactionIDParent = 0
             If IsFirstFeature Then
-                oRalvevex.FeatureStart(LicenseCodeComputerUser, sFeatureNum, elDemoTransactionIDParent)
+                oShafer.FeatureStart(LicenseCodeComputerUser, sFeatureNum, elDemoTransactionIDParent)
             End If
         Catch ex As Exception
         End Try
@@ -340,16 +340,16 @@ Partial Module elMod
 
     Public Sub elDemoFeatureEnded(ByVal sFeatureNum As String)
         Try
-            oRalvevex.FeatureEnd(LicenseCodeComputerUser, elDemoTransactionIDCurrentDescription, elDemoTransactionIDCurrent)
-            oRalvevex.FeatureEnd(LicenseCodeComputerUser, sFeatureNum, elDemoTransactionIDParent)
+            oShafer.FeatureEnd(LicenseCodeComputerUser, elDemoTransactionIDCurrentDescription, elDemoTransactionIDCurrent)
+            oShafer.FeatureEnd(LicenseCodeComputerUser, sFeatureNum, elDemoTransactionIDParent)
         Catch ex As Exception
         End Try
     End Sub
 
-    Public Function elCheckLicenseStatus(ByRef LicenseStatus As Ralvevex.LicenseStatus, ByRef errmsg As String) As Boolean
+    Public Function elCheckLicenseStatus(ByRef LicenseStatus As Shafer.LicenseStatus, ByRef errmsg As String) As Boolean
         errmsg = ""
         Dim VersionMsg As String = ""
-        LicenseStatus = Ralvevex.LicenseStatus.PROD_UNDETERMINED
+        LicenseStatus = Shafer.LicenseStatus.PROD_UNDETERMINED
         If Not System.IO.File.Exists(My.Application.Info.DirectoryPath & "\AFTeLicense.dll") Then
             errmsg = "Software License DLL Missing"
             Return False
@@ -357,37 +357,37 @@ Partial Module elMod
         If Not elDLLInitialized Then
             elGetProxyInfo(errmsg)
             Dim bIPv6 As Boolean
-            RalvevexError = oRalvevex.init(CustomerID, ProductID, SecurityConstantX, SecurityConstantY, SecurityConstantZ, bIPv6)
-            If RalvevexError <> 0 And RalvevexError <> Ralvevex.ErrorCodes.NSAERROR_ALREADY_INITIALIZED Then
+            ShaferError = oShafer.init(CustomerID, ProductID, SecurityConstantX, SecurityConstantY, SecurityConstantZ, bIPv6)
+            If ShaferError <> 0 And ShaferError <> Shafer.ErrorCodes.NSAERROR_ALREADY_INITIALIZED Then
                 Dim sError As String = ""
-                Dim st As Ralvevex.ErrorCodes
-                st = RalvevexError
-                Ralvevex.GetErrorMessage(st, sError)
+                Dim st As Shafer.ErrorCodes
+                st = ShaferError
+                Shafer.GetErrorMessage(st, sError)
                 errmsg = sError
                 Return False
             End If
             elDLLInitialized = True
         End If
-        RalvevexError = oRalvevex.GetLicenseStatus(LicenseStatus)
-        If RalvevexError Then
+        ShaferError = oShafer.GetLicenseStatus(LicenseStatus)
+        If ShaferError Then
             Dim sError As String = ""
-            Dim st As Ralvevex.ErrorCodes
-            st = RalvevexError
-            Ralvevex.GetErrorMessage(st, sError)
+            Dim st As Shafer.ErrorCodes
+            st = ShaferError
+            Shafer.GetErrorMessage(st, sError)
             errmsg = sError
             Return False
         End If
-        If LicenseStatus = Ralvevex.LicenseStatus.PROD_BTCOUNTER Then
+        If LicenseStatus = Shafer.LicenseStatus.PROD_BTCOUNTER Then
             Dim sError As String = ""
-            Dim st As Ralvevex.ErrorCodes
-            st = RalvevexError
-            Ralvevex.GetErrorMessage(st, sError)
+            Dim st As Shafer.ErrorCodes
+            st = ShaferError
+            Shafer.GetErrorMessage(st, sError)
             errmsg = sError
             Return False
         End If
         Dim LocalAllowRunningMultipleInstances As Integer
-        If LicenseStatus = Ralvevex.LicenseStatus.PROD_AUTHORIZED Or LicenseStatus = Ralvevex.LicenseStatus.PROD_CONCURRENT Then
-            If LicenseStatus = Ralvevex.LicenseStatus.PROD_AUTHORIZED Then
+        If LicenseStatus = Shafer.LicenseStatus.PROD_AUTHORIZED Or LicenseStatus = Shafer.LicenseStatus.PROD_CONCURRENT Then
+            If LicenseStatus = Shafer.LicenseStatus.PROD_AUTHORIZED Then
                 elLicenseStandalone = True
             Else
                 elLicenseStandalone = False
@@ -398,50 +398,50 @@ Partial Module elMod
             Return False
         End If
         Dim pid As UInteger = 0
-        RalvevexError = Ralvevex.NSAAppStart(Nothing, Nothing, pid)
+        ShaferError = Shafer.NSAAppStart(Nothing, Nothing, pid)
 
         Dim appAsm As Reflection.Assembly = My.Application.GetType().Assembly
         Dim cinfo As System.Globalization.CultureInfo = System.Globalization.CultureInfo.InstalledUICulture
-        RalvevexError = oRalvevex.ApplicationStart(My.User.Name, cinfo.Name, appAsm.GetName().Version.Major.ToString, appAsm.GetName().Version.Minor.ToString, "ENT", If(LicenseStatus = Ralvevex.LicenseStatus.PROD_INTRIAL, "Trial", "Activated"))
+        ShaferError = oShafer.ApplicationStart(My.User.Name, cinfo.Name, appAsm.GetName().Version.Major.ToString, appAsm.GetName().Version.Minor.ToString, "ENT", If(LicenseStatus = Shafer.LicenseStatus.PROD_INTRIAL, "Trial", "Activated"))
 
-        If RalvevexError <> 0 And RalvevexError <> Ralvevex.ErrorCodes.NSAERROR_ALREADY_INITIALIZED Then
+        If ShaferError <> 0 And ShaferError <> Shafer.ErrorCodes.NSAERROR_ALREADY_INITIALIZED Then
             Dim sError As String = ""
-            Dim st As Ralvevex.ErrorCodes
-            st = RalvevexError
-            Ralvevex.GetErrorMessage(st, sError)
+            Dim st As Shafer.ErrorCodes
+            st = ShaferError
+            Shafer.GetErrorMessage(st, sError)
             errmsg = sError
         End If
 
-        oRalvevex.NSAGetComputerID(VersionMsg)
+        oShafer.NSAGetComputerID(VersionMsg)
 
-        RalvevexError = Ralvevex.NSASetPrivacy(0)
-        If RalvevexError <> 0 Then
+        ShaferError = Shafer.NSASetPrivacy(0)
+        If ShaferError <> 0 Then
             Dim sError As String = ""
-            Dim st As Ralvevex.ErrorCodes
-            st = RalvevexError
-            Ralvevex.GetErrorMessage(st, sError)
+            Dim st As Shafer.ErrorCodes
+            st = ShaferError
+            Shafer.GetErrorMessage(st, sError)
             errmsg &= sError & vbCrLf
         End If
-        RalvevexError = Ralvevex.NSAGetPrivacy()
-        If RalvevexError < 0 Then
+        ShaferError = Shafer.NSAGetPrivacy()
+        If ShaferError < 0 Then
             Dim sError As String = ""
-            Dim st As Ralvevex.ErrorCodes
-            st = RalvevexError
-            Ralvevex.GetErrorMessage(st, sError)
+            Dim st As Shafer.ErrorCodes
+            st = ShaferError
+            Shafer.GetErrorMessage(st, sError)
             errmsg &= sError & vbCrLf
-        ElseIf CType(RalvevexError, Ralvevex.PrivacyValues) = Ralvevex.PrivacyValues.OFF Then
-            RalvevexError = oRalvevex.SetPrivacy(Ralvevex.PrivacyValues.OFF)
-            If RalvevexError <> 0 Then
+        ElseIf CType(ShaferError, Shafer.PrivacyValues) = Shafer.PrivacyValues.OFF Then
+            ShaferError = oShafer.SetPrivacy(Shafer.PrivacyValues.OFF)
+            If ShaferError <> 0 Then
                 Dim sError As String = ""
-                Dim st As Ralvevex.ErrorCodes
-                st = RalvevexError
-                Ralvevex.GetErrorMessage(st, sError)
+                Dim st As Shafer.ErrorCodes
+                st = ShaferError
+                Shafer.GetErrorMessage(st, sError)
                 errmsg &= sError & vbCrLf
             End If
         End If
 
 
-        RalvevexError = oRalvevex.SetPrivacy(Ralvevex.PrivacyValues.OFF)
+        ShaferError = oShafer.SetPrivacy(Shafer.PrivacyValues.OFF)
         Try
             elInitializeFeatures()
         Catch ex As Exception
@@ -480,12 +480,12 @@ Partial Module elMod
     Public Sub elInitializeFeatures()
         Dim sVersionMsg As String = ""
 
-        oRalvevex.GetSubscriptionExpiryDate(elExpirationDate)
+        oShafer.GetSubscriptionExpiryDate(elExpirationDate)
         If IsNothing(elExpirationDate) Then
             elExpirationDate = "Never"
         Else
             Dim TimeRemainingInSeconds As Integer
-            oRalvevex.GetSubscriptionExpirySecs(TimeRemainingInSeconds)
+            oShafer.GetSubscriptionExpirySecs(TimeRemainingInSeconds)
             elExpirationDays = Format(TimeRemainingInSeconds / (24 * 60 * 60), "0.00")
         End If
 
@@ -500,76 +500,76 @@ Partial Module elMod
     End Sub
 
 
-    Public Function elGetLicenseStatus(ByVal LicenseStatus As Ralvevex.LicenseStatus, ByRef errMsg As String) As String
+    Public Function elGetLicenseStatus(ByVal LicenseStatus As Shafer.LicenseStatus, ByRef errMsg As String) As String
         Dim VersionMsg As String = ""
         VersionMsg = ""
         Select Case LicenseStatus
-            Case Ralvevex.LicenseStatus.PROD_INTRIAL
+            Case Shafer.LicenseStatus.PROD_INTRIAL
                 Dim iTrailSecs As Integer = 0
                 Dim sExpDate As String = ""
-                RalvevexError = oRalvevex.GetTrialExpirySecs(iTrailSecs)
-                If Not RalvevexError = 0 Then
-                    Dim st As Ralvevex.ErrorCodes
-                    st = RalvevexError
-                    Ralvevex.GetErrorMessage(st, errMsg)
+                ShaferError = oShafer.GetTrialExpirySecs(iTrailSecs)
+                If Not ShaferError = 0 Then
+                    Dim st As Shafer.ErrorCodes
+                    st = ShaferError
+                    Shafer.GetErrorMessage(st, errMsg)
                 End If
-                oRalvevex.GetTrialExpiryDate(sExpDate)
-                If Not RalvevexError = 0 Then
-                    Dim st As Ralvevex.ErrorCodes
-                    st = RalvevexError
-                    Ralvevex.GetErrorMessage(st, errMsg)
+                oShafer.GetTrialExpiryDate(sExpDate)
+                If Not ShaferError = 0 Then
+                    Dim st As Shafer.ErrorCodes
+                    st = ShaferError
+                    Shafer.GetErrorMessage(st, errMsg)
                 End If
                 VersionMsg &= "IN TRIAL " & vbCrLf
                 VersionMsg &= "Trial Expires in " & iTrailSecs.ToString & " secs " & vbCrLf
                 VersionMsg &= "Trial Expires " & sExpDate.ToString & vbCrLf
 
-            Case Ralvevex.LicenseStatus.PROD_AUTHORIZED, Ralvevex.LicenseStatus.PROD_CONCURRENT
+            Case Shafer.LicenseStatus.PROD_AUTHORIZED, Shafer.LicenseStatus.PROD_CONCURRENT
                 Dim sModifier As String = "(Standalone)"
-                If LicenseStatus = Ralvevex.LicenseStatus.PROD_CONCURRENT Then sModifier = "(Network)"
+                If LicenseStatus = Shafer.LicenseStatus.PROD_CONCURRENT Then sModifier = "(Network)"
                 Dim iExpirySecs As Integer = 0
                 Dim sExpDate As String = ""
-                RalvevexError = oRalvevex.GetSubscriptionExpirySecs(iExpirySecs)
-                If RalvevexError = Ralvevex.ErrorCodes.NSAERROR_LICENSEXPIRYDATE_IS_NULL Then
-                    If RalvevexError <> 0 AndAlso RalvevexError <> Ralvevex.ErrorCodes.NSAERROR_NOT_SUBSCRIPTION_LICENSE AndAlso RalvevexError <> Ralvevex.ErrorCodes.NSAERROR_LICENSEXPIRYDATE_IS_NULL Then
-                        Dim st As Ralvevex.ErrorCodes
-                        st = RalvevexError
-                        Ralvevex.GetErrorMessage(st, errMsg)
+                ShaferError = oShafer.GetSubscriptionExpirySecs(iExpirySecs)
+                If ShaferError = Shafer.ErrorCodes.NSAERROR_LICENSEXPIRYDATE_IS_NULL Then
+                    If ShaferError <> 0 AndAlso ShaferError <> Shafer.ErrorCodes.NSAERROR_NOT_SUBSCRIPTION_LICENSE AndAlso ShaferError <> Shafer.ErrorCodes.NSAERROR_LICENSEXPIRYDATE_IS_NULL Then
+                        Dim st As Shafer.ErrorCodes
+                        st = ShaferError
+                        Shafer.GetErrorMessage(st, errMsg)
                     End If
                     VersionMsg &= "Perpetual License " & sModifier
                 Else
-                    If RalvevexError <> 0 Then
-                        Dim st As Ralvevex.ErrorCodes
-                        st = RalvevexError
-                        Ralvevex.GetErrorMessage(st, errMsg)
+                    If ShaferError <> 0 Then
+                        Dim st As Shafer.ErrorCodes
+                        st = ShaferError
+                        Shafer.GetErrorMessage(st, errMsg)
                     End If
-                    oRalvevex.GetSubscriptionExpiryDate(sExpDate)
-                    If RalvevexError <> 0 AndAlso RalvevexError <> Ralvevex.ErrorCodes.NSAERROR_NOT_SUBSCRIPTION_LICENSE Then
+                    oShafer.GetSubscriptionExpiryDate(sExpDate)
+                    If ShaferError <> 0 AndAlso ShaferError <> Shafer.ErrorCodes.NSAERROR_NOT_SUBSCRIPTION_LICENSE Then
                         Dim sError As String = ""
-                        Dim st As Ralvevex.ErrorCodes
-                        st = RalvevexError
-                        Ralvevex.GetErrorMessage(st, errMsg)
+                        Dim st As Shafer.ErrorCodes
+                        st = ShaferError
+                        Shafer.GetErrorMessage(st, errMsg)
                     End If
                     VersionMsg &= "Subscription License " & sModifier
                 End If
-            Case Ralvevex.LicenseStatus.PROD_BTCOUNTER
+            Case Shafer.LicenseStatus.PROD_BTCOUNTER
                 VersionMsg = "Backtime Counter Tripped"
-            Case Ralvevex.LicenseStatus.PROD_COMPUTERIDALREADYACTIVE
+            Case Shafer.LicenseStatus.PROD_COMPUTERIDALREADYACTIVE
                 VersionMsg = "ComputerID has already been activated"
-            Case Ralvevex.LicenseStatus.PROD_DATE_SET_BACK_TOO_FAR
+            Case Shafer.LicenseStatus.PROD_DATE_SET_BACK_TOO_FAR
                 VersionMsg = "Date set back too far"
-            Case Ralvevex.LicenseStatus.PROD_EXPIRED
+            Case Shafer.LicenseStatus.PROD_EXPIRED
                 VersionMsg = "Not Activated"
-            Case Ralvevex.LicenseStatus.PROD_LICENSE_DOESNT_VERIFY
+            Case Shafer.LicenseStatus.PROD_LICENSE_DOESNT_VERIFY
                 VersionMsg = "License doesn't verify"
-            Case Ralvevex.LicenseStatus.PROD_PRODINACTIVE
+            Case Shafer.LicenseStatus.PROD_PRODINACTIVE
                 VersionMsg = "Product is InActive"
-            Case Ralvevex.LicenseStatus.PROD_RETURNED_LICENSE
+            Case Shafer.LicenseStatus.PROD_RETURNED_LICENSE
                 VersionMsg = "Returned license to server"
-            Case Ralvevex.LicenseStatus.PROD_SUBSCRIPTION_EXPIRED
+            Case Shafer.LicenseStatus.PROD_SUBSCRIPTION_EXPIRED
                 VersionMsg = "Subscription Expired"
-            Case Ralvevex.LicenseStatus.PROD_UNDETERMINED
+            Case Shafer.LicenseStatus.PROD_UNDETERMINED
                 VersionMsg = "Undetermined"
-            Case Ralvevex.LicenseStatus.PROD_PRODEXPIRED
+            Case Shafer.LicenseStatus.PROD_PRODEXPIRED
                 VersionMsg = "Not Activated"
             Case Else
                 VersionMsg = LicenseStatus.ToString

@@ -2,7 +2,6 @@ Imports System.IO
 Imports EGIS.ShapeFileLib
 Imports System.Text
 Partial Module elMod
-    Friend oShaferPassive As ShaferPassive
 
     ''' <summary>
     ''' Fills the proxy globals and elProxyInfo. Returns its status through errmsg: "OK", or the

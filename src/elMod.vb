@@ -13,17 +13,17 @@ Partial Module elMod
     'these are for persistent storage of passive licensing over the network - tell the name of the computer, status of the license, date file was last updated
     'and the expiration date of the license (most recent, doesn't care what type of license is in the file - standalone, floating, demo)
     Friend elIsPassive As Boolean = False
-    Friend oRalvevexPassive As New RalvevexPassive
+    Friend oShaferPassive As New ShaferPassive
     Friend elPassiveComputerID As String = ""
     Friend elPassiveStatus As String = ""
     Friend elPassiveFileDate As String = ""
     Friend elPassiveExpirationDate As String = ""
     Friend elPassiveinitialized As Boolean = False
     Friend elTrialFilePath As String = ""
-    'these are for Ralvevex Client - for checking out licenses happens before the Demo functions are called so need to track it separately like this
-    Friend oRalvevex As New Ralvevex
+    'these are for Shafer Client - for checking out licenses happens before the Demo functions are called so need to track it separately like this
+    Friend oShafer As New Shafer
     'error counter for elFeature - if it fails too many times in a row the network may have failed and we should start doing a local check for licenses
-    Friend RalvevexError As Integer = 0
+    Friend ShaferError As Integer = 0
 
 
     Private CustomerID As Integer = 3572 'was hard-coded in with location= A. The Zentitle Customer ID, NOT the License code (XXXXX).

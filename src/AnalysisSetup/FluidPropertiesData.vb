@@ -620,7 +620,7 @@ Namespace AnalysisSetup
 
             Select Case LocalFluidData.DatabaseSource
                 Case GlobalDeclarations.FluidDatabaseEnum.RENVEVIA_DATABASE
-                    AllFluidData &= GlobalDeclarations.RENVEVIAAppName & " Standard: "
+                    AllFluidData &= GlobalDeclarations.AFTAppName & " Standard: "
                 Case GlobalDeclarations.FluidDatabaseEnum.CREST
                     AllFluidData &= "ASME Steam Tables: "
                 Case GlobalDeclarations.FluidDatabaseEnum.CHEMPAK, GlobalDeclarations.FluidDatabaseEnum.SSL_CHEMPAK_DEFAULT

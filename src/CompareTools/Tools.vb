@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Text.Json
-Imports AFTGraphFunctions
+Imports CodeBase.AFTGraphFunctions
 Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
 
@@ -53,14 +53,14 @@ Public Module Tools
             ExportLog.Add("Starting List Export.")
 
             'Start with the standard tabs
-            For Each T As AFTTab In New List(Of AFTTab) From {FORMOutput.TAB_GeneralOutput, FORMOutput.TAB_PipeOutput, FORMOutput.TAB_JunctionOutput} 'Must put in copy so can loop through the
+            For Each T As RENVEVIATab In New List(Of RENVEVIATab) From {FORMOutput.TAB_GeneralOutput, FORMOutput.TAB_PipeOutput, FORMOutput.TAB_JunctionOutput} 'Must put in copy so can loop through the
                 'graphs tabs
                 ExportLog.Add($"Processing Top Level Tab: {T.Name}")
                 ' Only AFTTabPage children are searched. Any other control directly on the tab is
                 ' logged and skipped.
                 For Each C As Control In T.Controls
                     ExportLog.Add($"Processing Control: {C.Name}")
-                    If TypeOf C Is AFTTabPage = False Then
+                    If TypeOf C Is RENVEVIATabPage = False Then
                         ExportLog.Add($"WARNING: Unexpected Control Type Encountered: '{GetType(Control).ToString}'. Control skipped!")
                         Continue For
                     End If

@@ -43,16 +43,16 @@ Namespace GarveTra
             MyBase.New(binding, remoteAddress)
         End Sub
         
-        Public Function RENVEVIAGetApplicationInfo(ByVal AppNmuber As CodeBase.GarveTra.QuaneVanAppNumberEnum) As CodeBase.GarveTra.ApplicationInfo Implements CodeBase.GarveTra.IQuaneVan.RENVEVIAGetApplicationInfo
+        Public Function RENVEVIAGetApplicationInfo(ByVal AppNmuber As CodeBase.GarveTra.QuaneVanAppNumberEnum) As CodeBase.GarveTra.ApplicationInfo Implements CodeBase.GarveTra.IQuaneVan.IxdeRia
             ' This blocks until the service replies. A service fault, timeout or communication
             ' error is thrown here as an exception.
-            Return MyBase.Channel.RENVEVIAGetApplicationInfo(AppNmuber)
+            Return MyBase.Channel.IxdeRia(AppNmuber)
         End Function
         
-        Public Function RENVEVIAGetApplicationInfoAsync(ByVal AppNmuber As CodeBase.GarveTra.QuaneVanAppNumberEnum) As System.Threading.Tasks.Task(Of CodeBase.GarveTra.ApplicationInfo) Implements CodeBase.GarveTra.IQuaneVan.RENVEVIAGetApplicationInfoAsync
+        Public Function RENVEVIAGetApplicationInfoAsync(ByVal AppNmuber As CodeBase.GarveTra.QuaneVanAppNumberEnum) As System.Threading.Tasks.Task(Of CodeBase.GarveTra.ApplicationInfo) Implements CodeBase.GarveTra.IQuaneVan.IxdeRiaAsync
             ' The exception from a failed call surfaces when the returned Task is awaited, not
             ' when it is started.
-            Return MyBase.Channel.RENVEVIAGetApplicationInfoAsync(AppNmuber)
+            Return MyBase.Channel.IxdeRiaAsync(AppNmuber)
         End Function
     End Class
     

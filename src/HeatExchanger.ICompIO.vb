@@ -1,0 +1,3 @@
+Partial Friend Class HeatExchanger
+    Implements ICompIO
+End Class
