@@ -360,39 +360,39 @@ Partial Class CheckValve_Form
         Me.TAB_Specs.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.TAB_ValveModel, Me.TAB_DesignAlerts, Me.TAB_Transient, Me.TAB_Optional, Me.TAB_Notes, Me.TAB_Sizing, Me.TAB_Status, Me.TAB_Parameters, Me.TAB_OpeningTransient, Me.TAB_ClosingTransient})
         Me.TAB_Specs.Location = New System.Drawing.Point(8, 8)
         Me.TAB_Specs.Name = "TAB_Specs"
-        Me.TAB_Specs.Size = New System.Drawing.Size(1584, 572)
+        Me.TAB_Specs.Size = New System.Drawing.Size(1422, 572)
         '
         'LBL_ReadOnly
         '
-        Me.LBL_ReadOnly.Location = New System.Drawing.Point(1604, 8)
+        Me.LBL_ReadOnly.Location = New System.Drawing.Point(1442, 8)
         Me.LBL_ReadOnly.Name = "LBL_ReadOnly"
         Me.LBL_ReadOnly.Size = New System.Drawing.Size(150, 17)
         Me.LBL_ReadOnly.Text = "READ-ONLY INFORMATION"
         '
         'LBL_JctNumber
         '
-        Me.LBL_JctNumber.Location = New System.Drawing.Point(1604, 29)
+        Me.LBL_JctNumber.Location = New System.Drawing.Point(1442, 29)
         Me.LBL_JctNumber.Name = "LBL_JctNumber"
         Me.LBL_JctNumber.Size = New System.Drawing.Size(150, 17)
         Me.LBL_JctNumber.Text = "Num&ber:"
         '
         'LBL_SameAs
         '
-        Me.LBL_SameAs.Location = New System.Drawing.Point(1604, 50)
+        Me.LBL_SameAs.Location = New System.Drawing.Point(1442, 50)
         Me.LBL_SameAs.Name = "LBL_SameAs"
         Me.LBL_SameAs.Size = New System.Drawing.Size(150, 17)
         Me.LBL_SameAs.Text = "Copy Data From J&ct..."
         '
         'LBL_Name
         '
-        Me.LBL_Name.Location = New System.Drawing.Point(1604, 71)
+        Me.LBL_Name.Location = New System.Drawing.Point(1442, 71)
         Me.LBL_Name.Name = "LBL_Name"
         Me.LBL_Name.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Name.Text = "Na&me:"
         '
         'LBL_CustomList
         '
-        Me.LBL_CustomList.Location = New System.Drawing.Point(1604, 92)
+        Me.LBL_CustomList.Location = New System.Drawing.Point(1442, 92)
         Me.LBL_CustomList.Name = "LBL_CustomList"
         Me.LBL_CustomList.Size = New System.Drawing.Size(150, 17)
         Me.LBL_CustomList.Text = "&Library Jct:"
@@ -447,7 +447,7 @@ Partial Class CheckValve_Form
         Me.FRM_Elevation.Controls.Add(Me.CHK_ElevationSame)
         Me.FRM_Elevation.Controls.Add(Me.LBL_ElevationIn)
         Me.FRM_Elevation.Controls.Add(Me.LBL_ElevationOut)
-        Me.FRM_Elevation.Location = New System.Drawing.Point(1604, 113)
+        Me.FRM_Elevation.Location = New System.Drawing.Point(1442, 113)
         Me.FRM_Elevation.Name = "FRM_Elevation"
         Me.FRM_Elevation.Size = New System.Drawing.Size(186, 163)
         Me.FRM_Elevation.Text = "Ele&vation"
@@ -486,40 +486,40 @@ Partial Class CheckValve_Form
         Me.FRM_Pipes.Controls.Add(Me.LBL_ConnectedPipe_Upstream)
         Me.FRM_Pipes.Controls.Add(Me.LBL_DownstreamPipe)
         Me.FRM_Pipes.Controls.Add(Me.LBL_UpstreamPipe)
-        Me.FRM_Pipes.Location = New System.Drawing.Point(1604, 280)
+        Me.FRM_Pipes.Location = New System.Drawing.Point(1442, 280)
         Me.FRM_Pipes.Name = "FRM_Pipes"
         Me.FRM_Pipes.Size = New System.Drawing.Size(166, 110)
         Me.FRM_Pipes.Text = "Arrang&ement"
         '
         'CMB_SameAs
         '
-        Me.CMB_SameAs.Location = New System.Drawing.Point(1604, 394)
+        Me.CMB_SameAs.Location = New System.Drawing.Point(1442, 394)
         Me.CMB_SameAs.Name = "CMB_SameAs"
         Me.CMB_SameAs.Size = New System.Drawing.Size(150, 21)
         '
         'BTN_Jump
         '
-        Me.BTN_Jump.Location = New System.Drawing.Point(1604, 419)
+        Me.BTN_Jump.Location = New System.Drawing.Point(1442, 419)
         Me.BTN_Jump.Name = "BTN_Jump"
         Me.BTN_Jump.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Jump.Text = "     &Jump..."
         '
         'CMB_Name
         '
-        Me.CMB_Name.Location = New System.Drawing.Point(1604, 448)
+        Me.CMB_Name.Location = New System.Drawing.Point(1442, 448)
         Me.CMB_Name.Name = "CMB_Name"
         Me.CMB_Name.Size = New System.Drawing.Size(150, 21)
         '
         'BTN_OK
         '
-        Me.BTN_OK.Location = New System.Drawing.Point(1604, 473)
+        Me.BTN_OK.Location = New System.Drawing.Point(1442, 473)
         Me.BTN_OK.Name = "BTN_OK"
         Me.BTN_OK.Size = New System.Drawing.Size(85, 25)
         Me.BTN_OK.Text = "&OK"
         '
         'BTN_Cancel
         '
-        Me.BTN_Cancel.Location = New System.Drawing.Point(1802, 8)
+        Me.BTN_Cancel.Location = New System.Drawing.Point(1640, 8)
         Me.BTN_Cancel.Name = "BTN_Cancel"
         Me.BTN_Cancel.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Cancel.Text = "     Cancel"
@@ -527,20 +527,20 @@ Partial Class CheckValve_Form
         '
         'BTN_Help
         '
-        Me.BTN_Help.Location = New System.Drawing.Point(1802, 37)
+        Me.BTN_Help.Location = New System.Drawing.Point(1640, 37)
         Me.BTN_Help.Name = "BTN_Help"
         Me.BTN_Help.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Help.Text = "&Help"
         '
         'TXT_JctNumber
         '
-        Me.TXT_JctNumber.Location = New System.Drawing.Point(1802, 66)
+        Me.TXT_JctNumber.Location = New System.Drawing.Point(1640, 66)
         Me.TXT_JctNumber.Name = "TXT_JctNumber"
         Me.TXT_JctNumber.Size = New System.Drawing.Size(100, 20)
         '
         'CMB_CustomList
         '
-        Me.CMB_CustomList.Location = New System.Drawing.Point(1802, 90)
+        Me.CMB_CustomList.Location = New System.Drawing.Point(1640, 90)
         Me.CMB_CustomList.Name = "CMB_CustomList"
         Me.CMB_CustomList.Size = New System.Drawing.Size(150, 21)
         '
@@ -565,7 +565,7 @@ Partial Class CheckValve_Form
         Me.FRM_CloseVelocity.Controls.Add(Me.CMB_DeltaPressureUnits)
         Me.FRM_CloseVelocity.Controls.Add(Me.TXT_DeltaPressure)
         Me.FRM_CloseVelocity.Controls.Add(Me.LBL_DeltaPressure)
-        Me.FRM_CloseVelocity.Location = New System.Drawing.Point(8, 8)
+        Me.FRM_CloseVelocity.Location = New System.Drawing.Point(828, 8)
         Me.FRM_CloseVelocity.Name = "FRM_CloseVelocity"
         Me.FRM_CloseVelocity.Size = New System.Drawing.Size(186, 189)
         Me.FRM_CloseVelocity.Text = "Close Velocity"
@@ -586,7 +586,7 @@ Partial Class CheckValve_Form
         '
         Me.FRM_RestrictedArea.Controls.Add(Me.CMB_RestrictedAreaUnits)
         Me.FRM_RestrictedArea.Controls.Add(Me.TXT_RestrictedArea)
-        Me.FRM_RestrictedArea.Location = New System.Drawing.Point(8, 201)
+        Me.FRM_RestrictedArea.Location = New System.Drawing.Point(828, 201)
         Me.FRM_RestrictedArea.Name = "FRM_RestrictedArea"
         Me.FRM_RestrictedArea.Size = New System.Drawing.Size(120, 75)
         Me.FRM_RestrictedArea.Text = "C&dA (for Sonic Choking - Optional)"
@@ -724,7 +724,7 @@ Partial Class CheckValve_Form
         Me.FRM_BaseAreaType.Controls.Add(Me.CMB_BaseAreaType)
         Me.FRM_BaseAreaType.Controls.Add(Me.TXT_UserBaseArea)
         Me.FRM_BaseAreaType.Controls.Add(Me.CMB_UserBaseAreaUnits)
-        Me.FRM_BaseAreaType.Location = New System.Drawing.Point(206, 8)
+        Me.FRM_BaseAreaType.Location = New System.Drawing.Point(1026, 8)
         Me.FRM_BaseAreaType.Name = "FRM_BaseAreaType"
         Me.FRM_BaseAreaType.Size = New System.Drawing.Size(166, 367)
         Me.FRM_BaseAreaType.Text = "Basis Area for Loss Model"
@@ -970,7 +970,7 @@ Partial Class CheckValve_Form
         Me.FRM_ValveCvData.Controls.Add(Me.BTN_EditCvThetaGrid)
         Me.FRM_ValveCvData.Controls.Add(Me.GRD_CvVsTheta)
         Me.FRM_ValveCvData.Controls.Add(Me.LBL_FullyOpenAngle)
-        Me.FRM_ValveCvData.Location = New System.Drawing.Point(1802, 115)
+        Me.FRM_ValveCvData.Location = New System.Drawing.Point(1640, 115)
         Me.FRM_ValveCvData.Name = "FRM_ValveCvData"
         Me.FRM_ValveCvData.Size = New System.Drawing.Size(618, 388)
         Me.FRM_ValveCvData.Text = "Valve Loss vs. Position (Θ)"
@@ -984,7 +984,7 @@ Partial Class CheckValve_Form
         '
         'PIC_CvThetaButton
         '
-        Me.PIC_CvThetaButton.Location = New System.Drawing.Point(2432, 8)
+        Me.PIC_CvThetaButton.Location = New System.Drawing.Point(2270, 8)
         Me.PIC_CvThetaButton.Name = "PIC_CvThetaButton"
         Me.PIC_CvThetaButton.Size = New System.Drawing.Size(32, 32)
         '
@@ -1003,20 +1003,20 @@ Partial Class CheckValve_Form
         '
         'LBL_DynamicPerf
         '
-        Me.LBL_DynamicPerf.Location = New System.Drawing.Point(2432, 44)
+        Me.LBL_DynamicPerf.Location = New System.Drawing.Point(2270, 44)
         Me.LBL_DynamicPerf.Name = "LBL_DynamicPerf"
         Me.LBL_DynamicPerf.Size = New System.Drawing.Size(150, 17)
         Me.LBL_DynamicPerf.Text = "Dynamic Perf"
         '
         'CMB_DynPerformance
         '
-        Me.CMB_DynPerformance.Location = New System.Drawing.Point(2432, 65)
+        Me.CMB_DynPerformance.Location = New System.Drawing.Point(2270, 65)
         Me.CMB_DynPerformance.Name = "CMB_DynPerformance"
         Me.CMB_DynPerformance.Size = New System.Drawing.Size(150, 21)
         '
         'LBL_ValveOrientationAngle
         '
-        Me.LBL_ValveOrientationAngle.Location = New System.Drawing.Point(2432, 90)
+        Me.LBL_ValveOrientationAngle.Location = New System.Drawing.Point(2270, 90)
         Me.LBL_ValveOrientationAngle.Name = "LBL_ValveOrientationAngle"
         Me.LBL_ValveOrientationAngle.Size = New System.Drawing.Size(150, 17)
         Me.LBL_ValveOrientationAngle.Text = "α:"
@@ -1044,7 +1044,7 @@ Partial Class CheckValve_Form
         '
         'OPT_ValveOrientation_SpecifyAngle
         '
-        Me.OPT_ValveOrientation_SpecifyAngle.Location = New System.Drawing.Point(2432, 111)
+        Me.OPT_ValveOrientation_SpecifyAngle.Location = New System.Drawing.Point(2270, 111)
         Me.OPT_ValveOrientation_SpecifyAngle.Name = "OPT_ValveOrientation_SpecifyAngle"
         Me.OPT_ValveOrientation_SpecifyAngle.Size = New System.Drawing.Size(170, 18)
         Me.OPT_ValveOrientation_SpecifyAngle.Text = "Specify Angle"
@@ -1052,7 +1052,7 @@ Partial Class CheckValve_Form
         '
         'OPT_ValveOrientation_Vertical
         '
-        Me.OPT_ValveOrientation_Vertical.Location = New System.Drawing.Point(2432, 133)
+        Me.OPT_ValveOrientation_Vertical.Location = New System.Drawing.Point(2270, 133)
         Me.OPT_ValveOrientation_Vertical.Name = "OPT_ValveOrientation_Vertical"
         Me.OPT_ValveOrientation_Vertical.Size = New System.Drawing.Size(170, 18)
         Me.OPT_ValveOrientation_Vertical.Text = "Vertical (Upward Flow)"
@@ -1060,7 +1060,7 @@ Partial Class CheckValve_Form
         '
         'OPT_ValveOrientation_Horizontal
         '
-        Me.OPT_ValveOrientation_Horizontal.Location = New System.Drawing.Point(2432, 155)
+        Me.OPT_ValveOrientation_Horizontal.Location = New System.Drawing.Point(2270, 155)
         Me.OPT_ValveOrientation_Horizontal.Name = "OPT_ValveOrientation_Horizontal"
         Me.OPT_ValveOrientation_Horizontal.Size = New System.Drawing.Size(170, 18)
         Me.OPT_ValveOrientation_Horizontal.Text = "Horizontal"
@@ -1095,7 +1095,7 @@ Partial Class CheckValve_Form
         '
         'OPT_SpecialCondition_Open
         '
-        Me.OPT_SpecialCondition_Open.Location = New System.Drawing.Point(2432, 177)
+        Me.OPT_SpecialCondition_Open.Location = New System.Drawing.Point(2270, 177)
         Me.OPT_SpecialCondition_Open.Name = "OPT_SpecialCondition_Open"
         Me.OPT_SpecialCondition_Open.Size = New System.Drawing.Size(170, 18)
         Me.OPT_SpecialCondition_Open.Text = "Special Condition Open"
@@ -1209,7 +1209,7 @@ Partial Class CheckValve_Form
         '
         'TXT_Loss
         '
-        Me.TXT_Loss.Location = New System.Drawing.Point(206, 379)
+        Me.TXT_Loss.Location = New System.Drawing.Point(1026, 379)
         Me.TXT_Loss.Name = "TXT_Loss"
         Me.TXT_Loss.Size = New System.Drawing.Size(100, 20)
         '
@@ -1259,7 +1259,7 @@ Partial Class CheckValve_Form
         Me.FRM_LossModel.Controls.Add(Me.OPT_Loss_ResistanceCurve)
         Me.FRM_LossModel.Controls.Add(Me.OPT_Loss_KConstant)
         Me.FRM_LossModel.Controls.Add(Me.OPT_Loss_Cv)
-        Me.FRM_LossModel.Location = New System.Drawing.Point(384, 8)
+        Me.FRM_LossModel.Location = New System.Drawing.Point(1204, 8)
         Me.FRM_LossModel.Name = "FRM_LossModel"
         Me.FRM_LossModel.Size = New System.Drawing.Size(186, 172)
         Me.FRM_LossModel.Text = "Subsonic Loss Model"
@@ -1318,7 +1318,7 @@ Partial Class CheckValve_Form
         '
         'LBL_MaxAxisValue
         '
-        Me.LBL_MaxAxisValue.Location = New System.Drawing.Point(2432, 199)
+        Me.LBL_MaxAxisValue.Location = New System.Drawing.Point(2270, 199)
         Me.LBL_MaxAxisValue.Name = "LBL_MaxAxisValue"
         Me.LBL_MaxAxisValue.Size = New System.Drawing.Size(150, 17)
         Me.LBL_MaxAxisValue.Text = "Max Axis Value"
@@ -1363,79 +1363,79 @@ Partial Class CheckValve_Form
         'TAB_Curve
         '
         Me.TAB_Curve.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.TAB_LossMultipliers, Me.TAB_Curve_Graph})
-        Me.TAB_Curve.Location = New System.Drawing.Point(582, 8)
+        Me.TAB_Curve.Location = New System.Drawing.Point(8, 8)
         Me.TAB_Curve.Name = "TAB_Curve"
         Me.TAB_Curve.Size = New System.Drawing.Size(808, 492)
         '
         'LBL_FD
         '
-        Me.LBL_FD.Location = New System.Drawing.Point(2432, 220)
+        Me.LBL_FD.Location = New System.Drawing.Point(2270, 220)
         Me.LBL_FD.Name = "LBL_FD"
         Me.LBL_FD.Size = New System.Drawing.Size(150, 17)
         Me.LBL_FD.Text = "F&D:"
         '
         'LBL_FL
         '
-        Me.LBL_FL.Location = New System.Drawing.Point(2432, 241)
+        Me.LBL_FL.Location = New System.Drawing.Point(2270, 241)
         Me.LBL_FL.Name = "LBL_FL"
         Me.LBL_FL.Size = New System.Drawing.Size(150, 17)
         Me.LBL_FL.Text = "F&L:"
         '
         'LBL_xt
         '
-        Me.LBL_xt.Location = New System.Drawing.Point(2432, 262)
+        Me.LBL_xt.Location = New System.Drawing.Point(2270, 262)
         Me.LBL_xt.Name = "LBL_xt"
         Me.LBL_xt.Size = New System.Drawing.Size(150, 17)
         Me.LBL_xt.Text = "&xT:"
         '
         'LBL_ID
         '
-        Me.LBL_ID.Location = New System.Drawing.Point(2432, 283)
+        Me.LBL_ID.Location = New System.Drawing.Point(2270, 283)
         Me.LBL_ID.Name = "LBL_ID"
         Me.LBL_ID.Size = New System.Drawing.Size(150, 17)
         Me.LBL_ID.Text = "Valv&e ID:"
         '
         'LBL_IDOptional
         '
-        Me.LBL_IDOptional.Location = New System.Drawing.Point(2432, 304)
+        Me.LBL_IDOptional.Location = New System.Drawing.Point(2270, 304)
         Me.LBL_IDOptional.Name = "LBL_IDOptional"
         Me.LBL_IDOptional.Size = New System.Drawing.Size(150, 17)
         Me.LBL_IDOptional.Text = "(Optional)"
         '
         'LBL_FDOptional
         '
-        Me.LBL_FDOptional.Location = New System.Drawing.Point(2432, 325)
+        Me.LBL_FDOptional.Location = New System.Drawing.Point(2270, 325)
         Me.LBL_FDOptional.Name = "LBL_FDOptional"
         Me.LBL_FDOptional.Size = New System.Drawing.Size(150, 17)
         Me.LBL_FDOptional.Text = "(Optional)"
         '
         'LBL_FLOptional
         '
-        Me.LBL_FLOptional.Location = New System.Drawing.Point(2432, 346)
+        Me.LBL_FLOptional.Location = New System.Drawing.Point(2270, 346)
         Me.LBL_FLOptional.Name = "LBL_FLOptional"
         Me.LBL_FLOptional.Size = New System.Drawing.Size(150, 17)
         Me.LBL_FLOptional.Text = "(Optional)"
         '
         'LBL_Loss
         '
-        Me.LBL_Loss.Location = New System.Drawing.Point(1402, 8)
+        Me.LBL_Loss.Location = New System.Drawing.Point(1204, 184)
         Me.LBL_Loss.Name = "LBL_Loss"
         Me.LBL_Loss.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Loss.Text = "&K:"
         '
         '_FRM_TabFolder_0
         '
+        Me._FRM_TabFolder_0.Controls.Add(Me.TAB_Curve)
         Me._FRM_TabFolder_0.Controls.Add(Me.FRM_CloseVelocity)
         Me._FRM_TabFolder_0.Controls.Add(Me.FRM_RestrictedArea)
         Me._FRM_TabFolder_0.Controls.Add(Me.FRM_BaseAreaType)
         Me._FRM_TabFolder_0.Controls.Add(Me.TXT_Loss)
         Me._FRM_TabFolder_0.Controls.Add(Me.FRM_LossModel)
-        Me._FRM_TabFolder_0.Controls.Add(Me.TAB_Curve)
         Me._FRM_TabFolder_0.Controls.Add(Me.LBL_Loss)
         Me._FRM_TabFolder_0.Controls.Add(Me.TXT_BaseArea)
         Me._FRM_TabFolder_0.Location = New System.Drawing.Point(8, 8)
         Me._FRM_TabFolder_0.Name = "_FRM_TabFolder_0"
-        Me._FRM_TabFolder_0.Size = New System.Drawing.Size(1560, 510)
+        Me._FRM_TabFolder_0.Size = New System.Drawing.Size(1398, 510)
         '
         'TAB_ValveModel
         '
@@ -1445,7 +1445,7 @@ Partial Class CheckValve_Form
         '
         'OPT_AbsoluteTransient_Relative
         '
-        Me.OPT_AbsoluteTransient_Relative.Location = New System.Drawing.Point(8, 20)
+        Me.OPT_AbsoluteTransient_Relative.Location = New System.Drawing.Point(8, 154)
         Me.OPT_AbsoluteTransient_Relative.Name = "OPT_AbsoluteTransient_Relative"
         Me.OPT_AbsoluteTransient_Relative.Size = New System.Drawing.Size(170, 18)
         Me.OPT_AbsoluteTransient_Relative.Text = "Relative To Steady-State Val&ue"
@@ -1453,7 +1453,7 @@ Partial Class CheckValve_Form
         '
         'OPT_AbsoluteTransient_Absolute
         '
-        Me.OPT_AbsoluteTransient_Absolute.Location = New System.Drawing.Point(8, 42)
+        Me.OPT_AbsoluteTransient_Absolute.Location = New System.Drawing.Point(8, 176)
         Me.OPT_AbsoluteTransient_Absolute.Name = "OPT_AbsoluteTransient_Absolute"
         Me.OPT_AbsoluteTransient_Absolute.Size = New System.Drawing.Size(170, 18)
         Me.OPT_AbsoluteTransient_Absolute.Text = "Absolute Val&ues"
@@ -1477,7 +1477,7 @@ Partial Class CheckValve_Form
         Me.FRM_TransientTab_OpeningTransient.Controls.Add(Me.BTN_ShowGraph_OpeningTransient)
         Me.FRM_TransientTab_OpeningTransient.Controls.Add(Me.GRD_TransientData_OpeningTransient)
         Me.FRM_TransientTab_OpeningTransient.Controls.Add(Me.BTN_EditTransGrid_OpeningTransient)
-        Me.FRM_TransientTab_OpeningTransient.Location = New System.Drawing.Point(2614, 8)
+        Me.FRM_TransientTab_OpeningTransient.Location = New System.Drawing.Point(2452, 8)
         Me.FRM_TransientTab_OpeningTransient.Name = "FRM_TransientTab_OpeningTransient"
         Me.FRM_TransientTab_OpeningTransient.Size = New System.Drawing.Size(436, 236)
         '
@@ -1498,7 +1498,7 @@ Partial Class CheckValve_Form
         Me.FRM_TransientTab_ClosingTransient.Controls.Add(Me.GRD_TransientData_ClosingTransient)
         Me.FRM_TransientTab_ClosingTransient.Controls.Add(Me.BTN_ShowGraph_ClosingTransient)
         Me.FRM_TransientTab_ClosingTransient.Controls.Add(Me.BTN_EditTransGrid_ClosingTransient)
-        Me.FRM_TransientTab_ClosingTransient.Location = New System.Drawing.Point(2614, 248)
+        Me.FRM_TransientTab_ClosingTransient.Location = New System.Drawing.Point(2452, 248)
         Me.FRM_TransientTab_ClosingTransient.Name = "FRM_TransientTab_ClosingTransient"
         Me.FRM_TransientTab_ClosingTransient.Size = New System.Drawing.Size(436, 236)
         '
@@ -1509,15 +1509,15 @@ Partial Class CheckValve_Form
         '
         'TAB_TransientData
         '
-        Me.TAB_TransientData.Location = New System.Drawing.Point(8, 64)
+        Me.TAB_TransientData.Location = New System.Drawing.Point(8, 20)
         Me.TAB_TransientData.Name = "TAB_TransientData"
         Me.TAB_TransientData.Size = New System.Drawing.Size(208, 130)
         '
         'FRM_TransientData
         '
+        Me.FRM_TransientData.Controls.Add(Me.TAB_TransientData)
         Me.FRM_TransientData.Controls.Add(Me.OPT_AbsoluteTransient_Relative)
         Me.FRM_TransientData.Controls.Add(Me.OPT_AbsoluteTransient_Absolute)
-        Me.FRM_TransientData.Controls.Add(Me.TAB_TransientData)
         Me.FRM_TransientData.Location = New System.Drawing.Point(8, 8)
         Me.FRM_TransientData.Name = "FRM_TransientData"
         Me.FRM_TransientData.Size = New System.Drawing.Size(224, 204)
@@ -1789,13 +1789,13 @@ Partial Class CheckValve_Form
         '
         'TXT_BaseArea
         '
-        Me.TXT_BaseArea.Location = New System.Drawing.Point(1402, 29)
+        Me.TXT_BaseArea.Location = New System.Drawing.Point(1204, 205)
         Me.TXT_BaseArea.Name = "TXT_BaseArea"
         Me.TXT_BaseArea.Size = New System.Drawing.Size(100, 20)
         '
         'CHK_AllowReopen
         '
-        Me.CHK_AllowReopen.Location = New System.Drawing.Point(2614, 488)
+        Me.CHK_AllowReopen.Location = New System.Drawing.Point(2452, 488)
         Me.CHK_AllowReopen.Name = "CHK_AllowReopen"
         Me.CHK_AllowReopen.Size = New System.Drawing.Size(170, 18)
         Me.CHK_AllowReopen.Text = "Allow Reopen"
@@ -1844,7 +1844,7 @@ Partial Class CheckValve_Form
         Me.FRM_InertiaModel.Controls.Add(Me.PNL_WithoutInertia)
         Me.FRM_InertiaModel.Controls.Add(Me.LBL_WithoutInertia)
         Me.FRM_InertiaModel.Controls.Add(Me.LBL_WithInertia)
-        Me.FRM_InertiaModel.Location = New System.Drawing.Point(3062, 8)
+        Me.FRM_InertiaModel.Location = New System.Drawing.Point(2900, 8)
         Me.FRM_InertiaModel.Name = "FRM_InertiaModel"
         Me.FRM_InertiaModel.Size = New System.Drawing.Size(166, 112)
         Me.FRM_InertiaModel.Text = "Valve Type"
@@ -1872,14 +1872,14 @@ Partial Class CheckValve_Form
         Me.FRM_SwingCheck_Model.Controls.Add(Me.BTN_Help_SubmergedWeight)
         Me.FRM_SwingCheck_Model.Controls.Add(Me.BTN_Help_SwingCheckInertia)
         Me.FRM_SwingCheck_Model.Controls.Add(Me.PNL_WithInertia)
-        Me.FRM_SwingCheck_Model.Location = New System.Drawing.Point(3240, 8)
+        Me.FRM_SwingCheck_Model.Location = New System.Drawing.Point(3078, 8)
         Me.FRM_SwingCheck_Model.Name = "FRM_SwingCheck_Model"
         Me.FRM_SwingCheck_Model.Size = New System.Drawing.Size(166, 408)
         Me.FRM_SwingCheck_Model.Text = "Disk Properties"
         '
         'PIC_CheckValveDiagram
         '
-        Me.PIC_CheckValveDiagram.Location = New System.Drawing.Point(3240, 420)
+        Me.PIC_CheckValveDiagram.Location = New System.Drawing.Point(3078, 420)
         Me.PIC_CheckValveDiagram.Name = "PIC_CheckValveDiagram"
         Me.PIC_CheckValveDiagram.Size = New System.Drawing.Size(32, 32)
         '

@@ -170,39 +170,39 @@ Partial Class DBCreate_Cost_Form
         '
         'TVW_Junctions
         '
-        Me.TVW_Junctions.Location = New System.Drawing.Point(8, 8)
+        Me.TVW_Junctions.Location = New System.Drawing.Point(712, 8)
         Me.TVW_Junctions.Name = "TVW_Junctions"
         Me.TVW_Junctions.Size = New System.Drawing.Size(220, 160)
         '
         'TVW_Summary
         '
-        Me.TVW_Summary.Location = New System.Drawing.Point(8, 172)
+        Me.TVW_Summary.Location = New System.Drawing.Point(712, 172)
         Me.TVW_Summary.Name = "TVW_Summary"
         Me.TVW_Summary.Size = New System.Drawing.Size(220, 160)
         '
         'BTN_DeleteJctCost
         '
-        Me.BTN_DeleteJctCost.Location = New System.Drawing.Point(8, 336)
+        Me.BTN_DeleteJctCost.Location = New System.Drawing.Point(712, 336)
         Me.BTN_DeleteJctCost.Name = "BTN_DeleteJctCost"
         Me.BTN_DeleteJctCost.Size = New System.Drawing.Size(85, 25)
         Me.BTN_DeleteJctCost.Text = "Delete Jct Cost"
         '
         'GRD_JctCosts
         '
-        Me.GRD_JctCosts.Location = New System.Drawing.Point(240, 8)
+        Me.GRD_JctCosts.Location = New System.Drawing.Point(944, 8)
         Me.GRD_JctCosts.Name = "GRD_JctCosts"
         Me.GRD_JctCosts.Size = New System.Drawing.Size(420, 160)
         '
         'LBL_CurrentJunction
         '
-        Me.LBL_CurrentJunction.Location = New System.Drawing.Point(240, 172)
+        Me.LBL_CurrentJunction.Location = New System.Drawing.Point(944, 172)
         Me.LBL_CurrentJunction.Name = "LBL_CurrentJunction"
         Me.LBL_CurrentJunction.Size = New System.Drawing.Size(150, 17)
         Me.LBL_CurrentJunction.Text = "Current Junction"
         '
         'LBL_JctList
         '
-        Me.LBL_JctList.Location = New System.Drawing.Point(240, 193)
+        Me.LBL_JctList.Location = New System.Drawing.Point(944, 193)
         Me.LBL_JctList.Name = "LBL_JctList"
         Me.LBL_JctList.Size = New System.Drawing.Size(150, 17)
         Me.LBL_JctList.Text = "Jct List"
@@ -328,27 +328,27 @@ Partial Class DBCreate_Cost_Form
         Me.FRM_ValveDef.Controls.Add(Me.LBL_Abbreviations_PctOpen)
         Me.FRM_ValveDef.Controls.Add(Me.LBL_Abbreviations_Diameter)
         Me.FRM_ValveDef.Controls.Add(Me.LBL_Abbreviations_Abbreviations)
-        Me.FRM_ValveDef.Location = New System.Drawing.Point(672, 8)
+        Me.FRM_ValveDef.Location = New System.Drawing.Point(1376, 8)
         Me.FRM_ValveDef.Name = "FRM_ValveDef"
         Me.FRM_ValveDef.Size = New System.Drawing.Size(166, 318)
         Me.FRM_ValveDef.Text = "Valve Def"
         '
         'GRD_AddLossCosts
         '
-        Me.GRD_AddLossCosts.Location = New System.Drawing.Point(672, 330)
+        Me.GRD_AddLossCosts.Location = New System.Drawing.Point(1376, 330)
         Me.GRD_AddLossCosts.Name = "GRD_AddLossCosts"
         Me.GRD_AddLossCosts.Size = New System.Drawing.Size(420, 160)
         '
         'LBL_CurrentAddLoss
         '
-        Me.LBL_CurrentAddLoss.Location = New System.Drawing.Point(672, 494)
+        Me.LBL_CurrentAddLoss.Location = New System.Drawing.Point(1376, 494)
         Me.LBL_CurrentAddLoss.Name = "LBL_CurrentAddLoss"
         Me.LBL_CurrentAddLoss.Size = New System.Drawing.Size(150, 17)
         Me.LBL_CurrentAddLoss.Text = "Current Add Loss"
         '
         'LBL_AddLossList
         '
-        Me.LBL_AddLossList.Location = New System.Drawing.Point(1104, 8)
+        Me.LBL_AddLossList.Location = New System.Drawing.Point(1808, 8)
         Me.LBL_AddLossList.Name = "LBL_AddLossList"
         Me.LBL_AddLossList.Size = New System.Drawing.Size(150, 17)
         Me.LBL_AddLossList.Text = "Add Loss List"
@@ -486,49 +486,49 @@ Partial Class DBCreate_Cost_Form
         '
         'BTN_Copy
         '
-        Me.BTN_Copy.Location = New System.Drawing.Point(1104, 29)
+        Me.BTN_Copy.Location = New System.Drawing.Point(1808, 29)
         Me.BTN_Copy.Name = "BTN_Copy"
         Me.BTN_Copy.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Copy.Text = "Copy"
         '
         'BTN_File
         '
-        Me.BTN_File.Location = New System.Drawing.Point(1104, 58)
+        Me.BTN_File.Location = New System.Drawing.Point(1808, 58)
         Me.BTN_File.Name = "BTN_File"
         Me.BTN_File.Size = New System.Drawing.Size(85, 25)
         Me.BTN_File.Text = "File"
         '
         'BTN_ExpandTree_Summary
         '
-        Me.BTN_ExpandTree_Summary.Location = New System.Drawing.Point(1104, 87)
+        Me.BTN_ExpandTree_Summary.Location = New System.Drawing.Point(1808, 87)
         Me.BTN_ExpandTree_Summary.Name = "BTN_ExpandTree_Summary"
         Me.BTN_ExpandTree_Summary.Size = New System.Drawing.Size(85, 25)
         Me.BTN_ExpandTree_Summary.Text = "Expand Tree Summary"
         '
         'LBL_Abbreviations_Idelchik
         '
-        Me.LBL_Abbreviations_Idelchik.Location = New System.Drawing.Point(1104, 116)
+        Me.LBL_Abbreviations_Idelchik.Location = New System.Drawing.Point(1808, 116)
         Me.LBL_Abbreviations_Idelchik.Name = "LBL_Abbreviations_Idelchik"
         Me.LBL_Abbreviations_Idelchik.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Abbreviations_Idelchik.Text = "Abbreviations Idelchik"
         '
         'LBL_Comment
         '
-        Me.LBL_Comment.Location = New System.Drawing.Point(1104, 137)
+        Me.LBL_Comment.Location = New System.Drawing.Point(1808, 137)
         Me.LBL_Comment.Name = "LBL_Comment"
         Me.LBL_Comment.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Comment.Text = "Comment"
         '
         'BTN_CollapseTree_Summary
         '
-        Me.BTN_CollapseTree_Summary.Location = New System.Drawing.Point(1104, 158)
+        Me.BTN_CollapseTree_Summary.Location = New System.Drawing.Point(1808, 158)
         Me.BTN_CollapseTree_Summary.Name = "BTN_CollapseTree_Summary"
         Me.BTN_CollapseTree_Summary.Size = New System.Drawing.Size(85, 25)
         Me.BTN_CollapseTree_Summary.Text = "Collapse Tree Summary"
         '
         'BTN_ExpandNode_Summary
         '
-        Me.BTN_ExpandNode_Summary.Location = New System.Drawing.Point(1104, 187)
+        Me.BTN_ExpandNode_Summary.Location = New System.Drawing.Point(1808, 187)
         Me.BTN_ExpandNode_Summary.Name = "BTN_ExpandNode_Summary"
         Me.BTN_ExpandNode_Summary.Size = New System.Drawing.Size(85, 25)
         Me.BTN_ExpandNode_Summary.Text = "Expand Node Summary"
@@ -548,7 +548,7 @@ Partial Class DBCreate_Cost_Form
         'TAB_Specs
         '
         Me.TAB_Specs.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.TAB_General, Me.TAB_PipeMaterials, Me.TAB_Junctions, Me.TAB_FittingsAndLosses, Me.TAB_Flanges, Me.TAB_Insulation, Me.TAB_Operational, Me.TAB_Tables, Me.TAB_Summary})
-        Me.TAB_Specs.Location = New System.Drawing.Point(1266, 8)
+        Me.TAB_Specs.Location = New System.Drawing.Point(8, 8)
         Me.TAB_Specs.Name = "TAB_Specs"
         Me.TAB_Specs.Size = New System.Drawing.Size(692, 459)
         '
@@ -560,131 +560,131 @@ Partial Class DBCreate_Cost_Form
         '
         'LBL_ReadOnly
         '
-        Me.LBL_ReadOnly.Location = New System.Drawing.Point(1266, 471)
+        Me.LBL_ReadOnly.Location = New System.Drawing.Point(1808, 216)
         Me.LBL_ReadOnly.Name = "LBL_ReadOnly"
         Me.LBL_ReadOnly.Size = New System.Drawing.Size(150, 17)
         Me.LBL_ReadOnly.Text = "READ-ONLY INFORMATION"
         '
         'LBL_Legend
         '
-        Me.LBL_Legend.Location = New System.Drawing.Point(1266, 492)
+        Me.LBL_Legend.Location = New System.Drawing.Point(1808, 237)
         Me.LBL_Legend.Name = "LBL_Legend"
         Me.LBL_Legend.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Legend.Text = "Legend Location:"
         '
         'LBL_DBInternalColor
         '
-        Me.LBL_DBInternalColor.Location = New System.Drawing.Point(1970, 8)
+        Me.LBL_DBInternalColor.Location = New System.Drawing.Point(1808, 258)
         Me.LBL_DBInternalColor.Name = "LBL_DBInternalColor"
         Me.LBL_DBInternalColor.Size = New System.Drawing.Size(150, 17)
         Me.LBL_DBInternalColor.Text = "AFT Internal Library (Read-Only)"
         '
         'LBL_DBExternalColor
         '
-        Me.LBL_DBExternalColor.Location = New System.Drawing.Point(1970, 29)
+        Me.LBL_DBExternalColor.Location = New System.Drawing.Point(1808, 279)
         Me.LBL_DBExternalColor.Name = "LBL_DBExternalColor"
         Me.LBL_DBExternalColor.Size = New System.Drawing.Size(150, 17)
         Me.LBL_DBExternalColor.Text = "External Library"
         '
         'LBL_DBLocalUserColor
         '
-        Me.LBL_DBLocalUserColor.Location = New System.Drawing.Point(1970, 50)
+        Me.LBL_DBLocalUserColor.Location = New System.Drawing.Point(1808, 300)
         Me.LBL_DBLocalUserColor.Name = "LBL_DBLocalUserColor"
         Me.LBL_DBLocalUserColor.Size = New System.Drawing.Size(150, 17)
         Me.LBL_DBLocalUserColor.Text = "Local User Library"
         '
         'BTN_SaveAs
         '
-        Me.BTN_SaveAs.Location = New System.Drawing.Point(1970, 71)
+        Me.BTN_SaveAs.Location = New System.Drawing.Point(1808, 321)
         Me.BTN_SaveAs.Name = "BTN_SaveAs"
         Me.BTN_SaveAs.Size = New System.Drawing.Size(85, 25)
         Me.BTN_SaveAs.Text = "Save As"
         '
         'BTN_OpenAny
         '
-        Me.BTN_OpenAny.Location = New System.Drawing.Point(1970, 100)
+        Me.BTN_OpenAny.Location = New System.Drawing.Point(1808, 350)
         Me.BTN_OpenAny.Name = "BTN_OpenAny"
         Me.BTN_OpenAny.Size = New System.Drawing.Size(85, 25)
         Me.BTN_OpenAny.Text = "Open Any"
         '
         'BTN_Save
         '
-        Me.BTN_Save.Location = New System.Drawing.Point(1970, 129)
+        Me.BTN_Save.Location = New System.Drawing.Point(1808, 379)
         Me.BTN_Save.Name = "BTN_Save"
         Me.BTN_Save.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Save.Text = "Save"
         '
         'BTN_Open
         '
-        Me.BTN_Open.Location = New System.Drawing.Point(1970, 158)
+        Me.BTN_Open.Location = New System.Drawing.Point(1808, 408)
         Me.BTN_Open.Name = "BTN_Open"
         Me.BTN_Open.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Open.Text = "Open"
         '
         'BTN_New
         '
-        Me.BTN_New.Location = New System.Drawing.Point(1970, 187)
+        Me.BTN_New.Location = New System.Drawing.Point(1808, 437)
         Me.BTN_New.Name = "BTN_New"
         Me.BTN_New.Size = New System.Drawing.Size(85, 25)
         Me.BTN_New.Text = "&New Material..."
         '
         'BTN_Close
         '
-        Me.BTN_Close.Location = New System.Drawing.Point(1970, 216)
+        Me.BTN_Close.Location = New System.Drawing.Point(1808, 466)
         Me.BTN_Close.Name = "BTN_Close"
         Me.BTN_Close.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Close.Text = "Close"
         '
         'BTN_Help
         '
-        Me.BTN_Help.Location = New System.Drawing.Point(1970, 245)
+        Me.BTN_Help.Location = New System.Drawing.Point(1808, 495)
         Me.BTN_Help.Name = "BTN_Help"
         Me.BTN_Help.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Help.Text = "&Help"
         '
         'LBL_NoDBMessage
         '
-        Me.LBL_NoDBMessage.Location = New System.Drawing.Point(1970, 274)
+        Me.LBL_NoDBMessage.Location = New System.Drawing.Point(1970, 8)
         Me.LBL_NoDBMessage.Name = "LBL_NoDBMessage"
         Me.LBL_NoDBMessage.Size = New System.Drawing.Size(150, 17)
         Me.LBL_NoDBMessage.Text = "No DBMessage"
         '
         'BTN_NoneGlobal
         '
-        Me.BTN_NoneGlobal.Location = New System.Drawing.Point(1970, 295)
+        Me.BTN_NoneGlobal.Location = New System.Drawing.Point(1970, 29)
         Me.BTN_NoneGlobal.Name = "BTN_NoneGlobal"
         Me.BTN_NoneGlobal.Size = New System.Drawing.Size(85, 25)
         Me.BTN_NoneGlobal.Text = "None Global"
         '
         'OPT_CostType_NonMonetary
         '
-        Me.OPT_CostType_NonMonetary.Location = New System.Drawing.Point(1970, 324)
+        Me.OPT_CostType_NonMonetary.Location = New System.Drawing.Point(1970, 58)
         Me.OPT_CostType_NonMonetary.Name = "OPT_CostType_NonMonetary"
         Me.OPT_CostType_NonMonetary.Size = New System.Drawing.Size(170, 18)
         Me.OPT_CostType_NonMonetary.Text = "Cost Type Non Monetary"
         '
         'OPT_CostType_Monetary
         '
-        Me.OPT_CostType_Monetary.Location = New System.Drawing.Point(1970, 346)
+        Me.OPT_CostType_Monetary.Location = New System.Drawing.Point(1970, 80)
         Me.OPT_CostType_Monetary.Name = "OPT_CostType_Monetary"
         Me.OPT_CostType_Monetary.Size = New System.Drawing.Size(170, 18)
         Me.OPT_CostType_Monetary.Text = "Cost Type Monetary"
         '
         'TXT_Association
         '
-        Me.TXT_Association.Location = New System.Drawing.Point(1970, 368)
+        Me.TXT_Association.Location = New System.Drawing.Point(1970, 102)
         Me.TXT_Association.Name = "TXT_Association"
         Me.TXT_Association.Size = New System.Drawing.Size(100, 20)
         '
         'CMB_MonetaryUnit
         '
-        Me.CMB_MonetaryUnit.Location = New System.Drawing.Point(1970, 392)
+        Me.CMB_MonetaryUnit.Location = New System.Drawing.Point(1970, 126)
         Me.CMB_MonetaryUnit.Name = "CMB_MonetaryUnit"
         Me.CMB_MonetaryUnit.Size = New System.Drawing.Size(100, 21)
         '
         'TXT_Description
         '
-        Me.TXT_Description.Location = New System.Drawing.Point(1970, 417)
+        Me.TXT_Description.Location = New System.Drawing.Point(1970, 151)
         Me.TXT_Description.Name = "TXT_Description"
         Me.TXT_Description.Size = New System.Drawing.Size(100, 20)
         '
@@ -696,34 +696,34 @@ Partial Class DBCreate_Cost_Form
         '
         'GRD_GlobalMultipliers
         '
-        Me.GRD_GlobalMultipliers.Location = New System.Drawing.Point(2152, 8)
+        Me.GRD_GlobalMultipliers.Location = New System.Drawing.Point(1970, 175)
         Me.GRD_GlobalMultipliers.Name = "GRD_GlobalMultipliers"
         Me.GRD_GlobalMultipliers.Size = New System.Drawing.Size(420, 160)
         '
         'LBL_Global
         '
-        Me.LBL_Global.Location = New System.Drawing.Point(2152, 172)
+        Me.LBL_Global.Location = New System.Drawing.Point(1970, 339)
         Me.LBL_Global.Name = "LBL_Global"
         Me.LBL_Global.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Global.Text = "Global"
         '
         'LBL_CostType
         '
-        Me.LBL_CostType.Location = New System.Drawing.Point(2152, 193)
+        Me.LBL_CostType.Location = New System.Drawing.Point(1970, 360)
         Me.LBL_CostType.Name = "LBL_CostType"
         Me.LBL_CostType.Size = New System.Drawing.Size(150, 17)
         Me.LBL_CostType.Text = "Cost Type"
         '
         'LBL_Association
         '
-        Me.LBL_Association.Location = New System.Drawing.Point(2152, 214)
+        Me.LBL_Association.Location = New System.Drawing.Point(1970, 381)
         Me.LBL_Association.Name = "LBL_Association"
         Me.LBL_Association.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Association.Text = "Association"
         '
         'LBL_MonetaryUnit
         '
-        Me.LBL_MonetaryUnit.Location = New System.Drawing.Point(2152, 235)
+        Me.LBL_MonetaryUnit.Location = New System.Drawing.Point(1970, 402)
         Me.LBL_MonetaryUnit.Name = "LBL_MonetaryUnit"
         Me.LBL_MonetaryUnit.Size = New System.Drawing.Size(150, 17)
         Me.LBL_MonetaryUnit.Text = "Monetary Unit"
@@ -737,49 +737,49 @@ Partial Class DBCreate_Cost_Form
         '
         'LBL_Notes
         '
-        Me.LBL_Notes.Location = New System.Drawing.Point(2152, 256)
+        Me.LBL_Notes.Location = New System.Drawing.Point(1970, 423)
         Me.LBL_Notes.Name = "LBL_Notes"
         Me.LBL_Notes.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Notes.Text = "Notes"
         '
         'LBL_CostFilename2
         '
-        Me.LBL_CostFilename2.Location = New System.Drawing.Point(2152, 277)
+        Me.LBL_CostFilename2.Location = New System.Drawing.Point(1970, 444)
         Me.LBL_CostFilename2.Name = "LBL_CostFilename2"
         Me.LBL_CostFilename2.Size = New System.Drawing.Size(150, 17)
         Me.LBL_CostFilename2.Text = "Cost Filename2"
         '
         'LBL_EngineeringFilename2
         '
-        Me.LBL_EngineeringFilename2.Location = New System.Drawing.Point(2152, 298)
+        Me.LBL_EngineeringFilename2.Location = New System.Drawing.Point(1970, 465)
         Me.LBL_EngineeringFilename2.Name = "LBL_EngineeringFilename2"
         Me.LBL_EngineeringFilename2.Size = New System.Drawing.Size(150, 17)
         Me.LBL_EngineeringFilename2.Text = "Engineering Filename2"
         '
         'LBL_EngineeringDescription2
         '
-        Me.LBL_EngineeringDescription2.Location = New System.Drawing.Point(2152, 319)
+        Me.LBL_EngineeringDescription2.Location = New System.Drawing.Point(1970, 486)
         Me.LBL_EngineeringDescription2.Name = "LBL_EngineeringDescription2"
         Me.LBL_EngineeringDescription2.Size = New System.Drawing.Size(150, 17)
         Me.LBL_EngineeringDescription2.Text = "Engineering Description2"
         '
         'LBL_EngineeringDescription
         '
-        Me.LBL_EngineeringDescription.Location = New System.Drawing.Point(2152, 340)
+        Me.LBL_EngineeringDescription.Location = New System.Drawing.Point(2402, 8)
         Me.LBL_EngineeringDescription.Name = "LBL_EngineeringDescription"
         Me.LBL_EngineeringDescription.Size = New System.Drawing.Size(150, 17)
         Me.LBL_EngineeringDescription.Text = "Engineering Description"
         '
         'LBL_EngineeringFilename
         '
-        Me.LBL_EngineeringFilename.Location = New System.Drawing.Point(2152, 361)
+        Me.LBL_EngineeringFilename.Location = New System.Drawing.Point(2402, 29)
         Me.LBL_EngineeringFilename.Name = "LBL_EngineeringFilename"
         Me.LBL_EngineeringFilename.Size = New System.Drawing.Size(150, 17)
         Me.LBL_EngineeringFilename.Text = "Engineering Filename"
         '
         'LBL_CostFilename
         '
-        Me.LBL_CostFilename.Location = New System.Drawing.Point(2152, 382)
+        Me.LBL_CostFilename.Location = New System.Drawing.Point(2402, 50)
         Me.LBL_CostFilename.Name = "LBL_CostFilename"
         Me.LBL_CostFilename.Size = New System.Drawing.Size(150, 17)
         Me.LBL_CostFilename.Text = "Cost Filename"
@@ -838,48 +838,48 @@ Partial Class DBCreate_Cost_Form
         Me.FRM_Sort.Controls.Add(Me.BTN_ExpandNode_PipeMaterials)
         Me.FRM_Sort.Controls.Add(Me.OPT_Sort_MaterialSizeType)
         Me.FRM_Sort.Controls.Add(Me.OPT_Sort_MaterialTypeSize)
-        Me.FRM_Sort.Location = New System.Drawing.Point(2584, 8)
+        Me.FRM_Sort.Location = New System.Drawing.Point(2402, 71)
         Me.FRM_Sort.Name = "FRM_Sort"
         Me.FRM_Sort.Size = New System.Drawing.Size(186, 157)
         Me.FRM_Sort.Text = "Sort"
         '
         'GRD_MaterialCosts
         '
-        Me.GRD_MaterialCosts.Location = New System.Drawing.Point(2584, 169)
+        Me.GRD_MaterialCosts.Location = New System.Drawing.Point(2402, 232)
         Me.GRD_MaterialCosts.Name = "GRD_MaterialCosts"
         Me.GRD_MaterialCosts.Size = New System.Drawing.Size(420, 160)
         '
         'BTN_DeleteMaterialCost
         '
-        Me.BTN_DeleteMaterialCost.Location = New System.Drawing.Point(2584, 333)
+        Me.BTN_DeleteMaterialCost.Location = New System.Drawing.Point(2402, 396)
         Me.BTN_DeleteMaterialCost.Name = "BTN_DeleteMaterialCost"
         Me.BTN_DeleteMaterialCost.Size = New System.Drawing.Size(85, 25)
         Me.BTN_DeleteMaterialCost.Text = "Delete Material Cost"
         '
         'BTN_NewMaterialCost
         '
-        Me.BTN_NewMaterialCost.Location = New System.Drawing.Point(2584, 362)
+        Me.BTN_NewMaterialCost.Location = New System.Drawing.Point(2402, 425)
         Me.BTN_NewMaterialCost.Name = "BTN_NewMaterialCost"
         Me.BTN_NewMaterialCost.Size = New System.Drawing.Size(85, 25)
         Me.BTN_NewMaterialCost.Text = "New Material Cost"
         '
         'LBL_Diameter
         '
-        Me.LBL_Diameter.Location = New System.Drawing.Point(2584, 391)
+        Me.LBL_Diameter.Location = New System.Drawing.Point(2402, 454)
         Me.LBL_Diameter.Name = "LBL_Diameter"
         Me.LBL_Diameter.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Diameter.Text = "Diameter"
         '
         'LBL_CurrentPipe
         '
-        Me.LBL_CurrentPipe.Location = New System.Drawing.Point(2584, 412)
+        Me.LBL_CurrentPipe.Location = New System.Drawing.Point(2402, 475)
         Me.LBL_CurrentPipe.Name = "LBL_CurrentPipe"
         Me.LBL_CurrentPipe.Size = New System.Drawing.Size(150, 17)
         Me.LBL_CurrentPipe.Text = "Current Pipe"
         '
         'LBL_MSTHeader
         '
-        Me.LBL_MSTHeader.Location = New System.Drawing.Point(2584, 433)
+        Me.LBL_MSTHeader.Location = New System.Drawing.Point(2402, 496)
         Me.LBL_MSTHeader.Name = "LBL_MSTHeader"
         Me.LBL_MSTHeader.Size = New System.Drawing.Size(150, 17)
         Me.LBL_MSTHeader.Text = "&Pipe Materials, Sizes and Types:"
@@ -899,35 +899,35 @@ Partial Class DBCreate_Cost_Form
         '
         'BTN_ExpandTree_Junctions
         '
-        Me.BTN_ExpandTree_Junctions.Location = New System.Drawing.Point(2584, 454)
+        Me.BTN_ExpandTree_Junctions.Location = New System.Drawing.Point(2834, 8)
         Me.BTN_ExpandTree_Junctions.Name = "BTN_ExpandTree_Junctions"
         Me.BTN_ExpandTree_Junctions.Size = New System.Drawing.Size(85, 25)
         Me.BTN_ExpandTree_Junctions.Text = "Expand Tree Junctions"
         '
         'BTN_CollapseTree_Junctions
         '
-        Me.BTN_CollapseTree_Junctions.Location = New System.Drawing.Point(2584, 483)
+        Me.BTN_CollapseTree_Junctions.Location = New System.Drawing.Point(2834, 37)
         Me.BTN_CollapseTree_Junctions.Name = "BTN_CollapseTree_Junctions"
         Me.BTN_CollapseTree_Junctions.Size = New System.Drawing.Size(85, 25)
         Me.BTN_CollapseTree_Junctions.Text = "Collapse Tree Junctions"
         '
         'BTN_ExpandNode_Junctions
         '
-        Me.BTN_ExpandNode_Junctions.Location = New System.Drawing.Point(3016, 8)
+        Me.BTN_ExpandNode_Junctions.Location = New System.Drawing.Point(2834, 66)
         Me.BTN_ExpandNode_Junctions.Name = "BTN_ExpandNode_Junctions"
         Me.BTN_ExpandNode_Junctions.Size = New System.Drawing.Size(85, 25)
         Me.BTN_ExpandNode_Junctions.Text = "Expand Node Junctions"
         '
         'BTN_JctEngData
         '
-        Me.BTN_JctEngData.Location = New System.Drawing.Point(3016, 37)
+        Me.BTN_JctEngData.Location = New System.Drawing.Point(2834, 95)
         Me.BTN_JctEngData.Name = "BTN_JctEngData"
         Me.BTN_JctEngData.Size = New System.Drawing.Size(85, 25)
         Me.BTN_JctEngData.Text = "Jct Eng Data"
         '
         'BTN_NewJctCost
         '
-        Me.BTN_NewJctCost.Location = New System.Drawing.Point(3016, 66)
+        Me.BTN_NewJctCost.Location = New System.Drawing.Point(2834, 124)
         Me.BTN_NewJctCost.Name = "BTN_NewJctCost"
         Me.BTN_NewJctCost.Size = New System.Drawing.Size(85, 25)
         Me.BTN_NewJctCost.Text = "New Jct Cost"
@@ -959,7 +959,7 @@ Partial Class DBCreate_Cost_Form
         '
         'TVW_Materials
         '
-        Me.TVW_Materials.Location = New System.Drawing.Point(3016, 95)
+        Me.TVW_Materials.Location = New System.Drawing.Point(2834, 153)
         Me.TVW_Materials.Name = "TVW_Materials"
         Me.TVW_Materials.Size = New System.Drawing.Size(220, 160)
         '
@@ -1043,20 +1043,20 @@ Partial Class DBCreate_Cost_Form
         Me.PNL_Info.Controls.Add(Me.CHK_PumpDiscrete)
         Me.PNL_Info.Controls.Add(Me.BTN_JunctionImport)
         Me.PNL_Info.Controls.Add(Me.BTN_JunctionExport)
-        Me.PNL_Info.Location = New System.Drawing.Point(3248, 8)
+        Me.PNL_Info.Location = New System.Drawing.Point(3066, 8)
         Me.PNL_Info.Name = "PNL_Info"
         Me.PNL_Info.Size = New System.Drawing.Size(252, 368)
         '
         'Label5
         '
-        Me.Label5.Location = New System.Drawing.Point(3248, 380)
+        Me.Label5.Location = New System.Drawing.Point(3066, 380)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(150, 17)
         Me.Label5.Text = "Label5"
         '
         'LBL_OpenAny
         '
-        Me.LBL_OpenAny.Location = New System.Drawing.Point(3248, 401)
+        Me.LBL_OpenAny.Location = New System.Drawing.Point(3066, 401)
         Me.LBL_OpenAny.Name = "LBL_OpenAny"
         Me.LBL_OpenAny.Size = New System.Drawing.Size(150, 17)
         Me.LBL_OpenAny.Text = "Open Any"
@@ -1070,35 +1070,35 @@ Partial Class DBCreate_Cost_Form
         '
         'LBL_OpenAvail
         '
-        Me.LBL_OpenAvail.Location = New System.Drawing.Point(3248, 422)
+        Me.LBL_OpenAvail.Location = New System.Drawing.Point(3066, 422)
         Me.LBL_OpenAvail.Name = "LBL_OpenAvail"
         Me.LBL_OpenAvail.Size = New System.Drawing.Size(150, 17)
         Me.LBL_OpenAvail.Text = "Open Avail"
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(3248, 443)
+        Me.Label2.Location = New System.Drawing.Point(3066, 443)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(150, 17)
         Me.Label2.Text = "(degrees)"
         '
         'LBL_New
         '
-        Me.LBL_New.Location = New System.Drawing.Point(3248, 464)
+        Me.LBL_New.Location = New System.Drawing.Point(3066, 464)
         Me.LBL_New.Name = "LBL_New"
         Me.LBL_New.Size = New System.Drawing.Size(150, 17)
         Me.LBL_New.Text = "New"
         '
         'LBL_Info
         '
-        Me.LBL_Info.Location = New System.Drawing.Point(3248, 485)
+        Me.LBL_Info.Location = New System.Drawing.Point(3066, 485)
         Me.LBL_Info.Name = "LBL_Info"
         Me.LBL_Info.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Info.Text = "Info"
         '
         'BTN_EditTableGrid
         '
-        Me.BTN_EditTableGrid.Location = New System.Drawing.Point(3512, 8)
+        Me.BTN_EditTableGrid.Location = New System.Drawing.Point(3330, 8)
         Me.BTN_EditTableGrid.Name = "BTN_EditTableGrid"
         Me.BTN_EditTableGrid.Size = New System.Drawing.Size(100, 25)
         Me.BTN_EditTableGrid.Text = "Edit Table Grid"
@@ -1106,7 +1106,8 @@ Partial Class DBCreate_Cost_Form
         'DBCreate_Cost_Form
         '
         Me.AutoScroll = True
-        Me.ClientSize = New System.Drawing.Size(1000, 521)
+        Me.ClientSize = New System.Drawing.Size(1000, 530)
+        Me.Controls.Add(Me.TAB_Specs)
         Me.Controls.Add(Me.TVW_Junctions)
         Me.Controls.Add(Me.TVW_Summary)
         Me.Controls.Add(Me.BTN_DeleteJctCost)
@@ -1124,7 +1125,6 @@ Partial Class DBCreate_Cost_Form
         Me.Controls.Add(Me.LBL_Comment)
         Me.Controls.Add(Me.BTN_CollapseTree_Summary)
         Me.Controls.Add(Me.BTN_ExpandNode_Summary)
-        Me.Controls.Add(Me.TAB_Specs)
         Me.Controls.Add(Me.LBL_ReadOnly)
         Me.Controls.Add(Me.LBL_Legend)
         Me.Controls.Add(Me.LBL_DBInternalColor)

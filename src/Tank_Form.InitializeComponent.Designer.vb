@@ -389,7 +389,7 @@ Partial Class Tank_Form
         '
         'LBL_TransientType
         '
-        Me.LBL_TransientType.Location = New System.Drawing.Point(8, 8)
+        Me.LBL_TransientType.Location = New System.Drawing.Point(772, 142)
         Me.LBL_TransientType.Name = "LBL_TransientType"
         Me.LBL_TransientType.Size = New System.Drawing.Size(150, 17)
         Me.LBL_TransientType.Text = "Transient Type"
@@ -495,34 +495,34 @@ Partial Class Tank_Form
         Me.FRM_TankGeometry.Controls.Add(Me.LBL_TankVolume)
         Me.FRM_TankGeometry.Controls.Add(Me.LBL_TankLevel)
         Me.FRM_TankGeometry.Controls.Add(Me.IMG_VariableTankAreaDiagram)
-        Me.FRM_TankGeometry.Location = New System.Drawing.Point(8, 29)
+        Me.FRM_TankGeometry.Location = New System.Drawing.Point(772, 163)
         Me.FRM_TankGeometry.Name = "FRM_TankGeometry"
         Me.FRM_TankGeometry.Size = New System.Drawing.Size(202, 306)
         Me.FRM_TankGeometry.Text = "Tank Geometry"
         '
         'BTN_EditAreaGrid
         '
-        Me.BTN_EditAreaGrid.Location = New System.Drawing.Point(8, 339)
+        Me.BTN_EditAreaGrid.Location = New System.Drawing.Point(772, 473)
         Me.BTN_EditAreaGrid.Name = "BTN_EditAreaGrid"
         Me.BTN_EditAreaGrid.Size = New System.Drawing.Size(100, 25)
         Me.BTN_EditAreaGrid.Text = "Edit Area Grid"
         '
         'LBL_TankVolumeUnits
         '
-        Me.LBL_TankVolumeUnits.Location = New System.Drawing.Point(8, 368)
+        Me.LBL_TankVolumeUnits.Location = New System.Drawing.Point(772, 502)
         Me.LBL_TankVolumeUnits.Name = "LBL_TankVolumeUnits"
         Me.LBL_TankVolumeUnits.Size = New System.Drawing.Size(150, 17)
         Me.LBL_TankVolumeUnits.Text = "Tank Volume Units"
         '
         'CMB_TankVolumeUnits
         '
-        Me.CMB_TankVolumeUnits.Location = New System.Drawing.Point(8, 389)
+        Me.CMB_TankVolumeUnits.Location = New System.Drawing.Point(992, 8)
         Me.CMB_TankVolumeUnits.Name = "CMB_TankVolumeUnits"
         Me.CMB_TankVolumeUnits.Size = New System.Drawing.Size(100, 21)
         '
         'GRD_TankVolume
         '
-        Me.GRD_TankVolume.Location = New System.Drawing.Point(222, 8)
+        Me.GRD_TankVolume.Location = New System.Drawing.Point(992, 33)
         Me.GRD_TankVolume.Name = "GRD_TankVolume"
         Me.GRD_TankVolume.Size = New System.Drawing.Size(420, 160)
         '
@@ -704,39 +704,39 @@ Partial Class Tank_Form
         Me.FRM_PipeLocationBasis.Controls.Add(Me.OPT_TankArea_Constant)
         Me.FRM_PipeLocationBasis.Controls.Add(Me.OPT_TankArea_Variable)
         Me.FRM_PipeLocationBasis.Controls.Add(Me.CHK_UpdateDensity)
-        Me.FRM_PipeLocationBasis.Location = New System.Drawing.Point(654, 8)
+        Me.FRM_PipeLocationBasis.Location = New System.Drawing.Point(1424, 8)
         Me.FRM_PipeLocationBasis.Name = "FRM_PipeLocationBasis"
         Me.FRM_PipeLocationBasis.Size = New System.Drawing.Size(234, 460)
         '
         'CMB_SameAs
         '
-        Me.CMB_SameAs.Location = New System.Drawing.Point(654, 472)
+        Me.CMB_SameAs.Location = New System.Drawing.Point(1424, 472)
         Me.CMB_SameAs.Name = "CMB_SameAs"
         Me.CMB_SameAs.Size = New System.Drawing.Size(150, 21)
         '
         'BTN_Jump
         '
-        Me.BTN_Jump.Location = New System.Drawing.Point(900, 8)
+        Me.BTN_Jump.Location = New System.Drawing.Point(1670, 8)
         Me.BTN_Jump.Name = "BTN_Jump"
         Me.BTN_Jump.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Jump.Text = "     &Jump..."
         '
         'CMB_Name
         '
-        Me.CMB_Name.Location = New System.Drawing.Point(900, 37)
+        Me.CMB_Name.Location = New System.Drawing.Point(1670, 37)
         Me.CMB_Name.Name = "CMB_Name"
         Me.CMB_Name.Size = New System.Drawing.Size(150, 21)
         '
         'BTN_OK
         '
-        Me.BTN_OK.Location = New System.Drawing.Point(900, 62)
+        Me.BTN_OK.Location = New System.Drawing.Point(1670, 62)
         Me.BTN_OK.Name = "BTN_OK"
         Me.BTN_OK.Size = New System.Drawing.Size(85, 25)
         Me.BTN_OK.Text = "&OK"
         '
         'BTN_Cancel
         '
-        Me.BTN_Cancel.Location = New System.Drawing.Point(900, 91)
+        Me.BTN_Cancel.Location = New System.Drawing.Point(1670, 91)
         Me.BTN_Cancel.Name = "BTN_Cancel"
         Me.BTN_Cancel.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Cancel.Text = "Close"
@@ -744,20 +744,20 @@ Partial Class Tank_Form
         '
         'BTN_Help
         '
-        Me.BTN_Help.Location = New System.Drawing.Point(900, 120)
+        Me.BTN_Help.Location = New System.Drawing.Point(1670, 120)
         Me.BTN_Help.Name = "BTN_Help"
         Me.BTN_Help.Size = New System.Drawing.Size(85, 25)
         Me.BTN_Help.Text = "&Help"
         '
         'TXT_JctNumber
         '
-        Me.TXT_JctNumber.Location = New System.Drawing.Point(900, 149)
+        Me.TXT_JctNumber.Location = New System.Drawing.Point(1670, 149)
         Me.TXT_JctNumber.Name = "TXT_JctNumber"
         Me.TXT_JctNumber.Size = New System.Drawing.Size(100, 20)
         '
         'CMB_CustomList
         '
-        Me.CMB_CustomList.Location = New System.Drawing.Point(900, 173)
+        Me.CMB_CustomList.Location = New System.Drawing.Point(1670, 173)
         Me.CMB_CustomList.Name = "CMB_CustomList"
         Me.CMB_CustomList.Size = New System.Drawing.Size(150, 21)
         '
@@ -777,56 +777,56 @@ Partial Class Tank_Form
         '
         Me.FRM_Elevation.Controls.Add(Me.CMB_ElevationUnits)
         Me.FRM_Elevation.Controls.Add(Me.TXT_Elevation)
-        Me.FRM_Elevation.Location = New System.Drawing.Point(900, 198)
+        Me.FRM_Elevation.Location = New System.Drawing.Point(1670, 198)
         Me.FRM_Elevation.Name = "FRM_Elevation"
         Me.FRM_Elevation.Size = New System.Drawing.Size(120, 75)
         Me.FRM_Elevation.Text = "Ele&vation"
         '
         'LBL_ZeroDepthMessage
         '
-        Me.LBL_ZeroDepthMessage.Location = New System.Drawing.Point(900, 277)
+        Me.LBL_ZeroDepthMessage.Location = New System.Drawing.Point(1670, 277)
         Me.LBL_ZeroDepthMessage.Name = "LBL_ZeroDepthMessage"
         Me.LBL_ZeroDepthMessage.Size = New System.Drawing.Size(150, 17)
         Me.LBL_ZeroDepthMessage.Text = "Zero Depth Message"
         '
         'LBL_ReadOnly
         '
-        Me.LBL_ReadOnly.Location = New System.Drawing.Point(900, 298)
+        Me.LBL_ReadOnly.Location = New System.Drawing.Point(1670, 298)
         Me.LBL_ReadOnly.Name = "LBL_ReadOnly"
         Me.LBL_ReadOnly.Size = New System.Drawing.Size(150, 17)
         Me.LBL_ReadOnly.Text = "READ-ONLY INFORMATION"
         '
         'LBL_SameAs
         '
-        Me.LBL_SameAs.Location = New System.Drawing.Point(900, 319)
+        Me.LBL_SameAs.Location = New System.Drawing.Point(1670, 319)
         Me.LBL_SameAs.Name = "LBL_SameAs"
         Me.LBL_SameAs.Size = New System.Drawing.Size(150, 17)
         Me.LBL_SameAs.Text = "Copy Data From J&ct..."
         '
         'LBL_JctNumber
         '
-        Me.LBL_JctNumber.Location = New System.Drawing.Point(900, 340)
+        Me.LBL_JctNumber.Location = New System.Drawing.Point(1670, 340)
         Me.LBL_JctNumber.Name = "LBL_JctNumber"
         Me.LBL_JctNumber.Size = New System.Drawing.Size(150, 17)
         Me.LBL_JctNumber.Text = "Num&ber:"
         '
         'LBL_Name
         '
-        Me.LBL_Name.Location = New System.Drawing.Point(900, 361)
+        Me.LBL_Name.Location = New System.Drawing.Point(1670, 361)
         Me.LBL_Name.Name = "LBL_Name"
         Me.LBL_Name.Size = New System.Drawing.Size(150, 17)
         Me.LBL_Name.Text = "Na&me:"
         '
         'LBL_CustomList
         '
-        Me.LBL_CustomList.Location = New System.Drawing.Point(900, 382)
+        Me.LBL_CustomList.Location = New System.Drawing.Point(1670, 382)
         Me.LBL_CustomList.Name = "LBL_CustomList"
         Me.LBL_CustomList.Size = New System.Drawing.Size(150, 17)
         Me.LBL_CustomList.Text = "&Library Jct:"
         '
         'LBL_NeededPipes
         '
-        Me.LBL_NeededPipes.Location = New System.Drawing.Point(900, 403)
+        Me.LBL_NeededPipes.Location = New System.Drawing.Point(1670, 403)
         Me.LBL_NeededPipes.Name = "LBL_NeededPipes"
         Me.LBL_NeededPipes.Size = New System.Drawing.Size(150, 17)
         Me.LBL_NeededPipes.Text = "Only one connecting pipe is allowed when the assigned pressure is static."
@@ -1074,25 +1074,25 @@ Partial Class Tank_Form
         Me.FRM_TankHeight.Controls.Add(Me.FRM_LiquidElevation)
         Me.FRM_TankHeight.Controls.Add(Me.CMB_LiquidElevationUnits)
         Me.FRM_TankHeight.Controls.Add(Me.TXT_LiquidElevation)
-        Me.FRM_TankHeight.Location = New System.Drawing.Point(1062, 8)
+        Me.FRM_TankHeight.Location = New System.Drawing.Point(1832, 8)
         Me.FRM_TankHeight.Name = "FRM_TankHeight"
         Me.FRM_TankHeight.Size = New System.Drawing.Size(672, 577)
         '
         'TXT_TankHeight
         '
-        Me.TXT_TankHeight.Location = New System.Drawing.Point(1746, 8)
+        Me.TXT_TankHeight.Location = New System.Drawing.Point(2516, 8)
         Me.TXT_TankHeight.Name = "TXT_TankHeight"
         Me.TXT_TankHeight.Size = New System.Drawing.Size(100, 20)
         '
         'CMB_TankHeightUnits
         '
-        Me.CMB_TankHeightUnits.Location = New System.Drawing.Point(1746, 32)
+        Me.CMB_TankHeightUnits.Location = New System.Drawing.Point(2516, 32)
         Me.CMB_TankHeightUnits.Name = "CMB_TankHeightUnits"
         Me.CMB_TankHeightUnits.Size = New System.Drawing.Size(100, 21)
         '
         'IMG_ReservoirDiagram
         '
-        Me.IMG_ReservoirDiagram.Location = New System.Drawing.Point(1746, 57)
+        Me.IMG_ReservoirDiagram.Location = New System.Drawing.Point(2516, 57)
         Me.IMG_ReservoirDiagram.Name = "IMG_ReservoirDiagram"
         Me.IMG_ReservoirDiagram.Size = New System.Drawing.Size(32, 32)
         '
@@ -1185,7 +1185,7 @@ Partial Class Tank_Form
         'TAB_Specs
         '
         Me.TAB_Specs.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.TAB_Optional, Me.TAB_Transient, Me.TAB_ReservoirModel, Me.TAB_Sizing, Me.TAB_Notes, Me.TAB_Status, Me.TAB_DesignAlerts, Me.TAB_PipeDepthAndLossCoefficiencts, Me.TAB_TankModel})
-        Me.TAB_Specs.Location = New System.Drawing.Point(1858, 8)
+        Me.TAB_Specs.Location = New System.Drawing.Point(8, 8)
         Me.TAB_Specs.Name = "TAB_Specs"
         Me.TAB_Specs.Size = New System.Drawing.Size(752, 551)
         '
@@ -1225,7 +1225,7 @@ Partial Class Tank_Form
         Me.FRM_ThermodynamicProcess.Controls.Add(Me.OPT_HeatType_Enthalpy)
         Me.FRM_ThermodynamicProcess.Controls.Add(Me.OPT_HeatType_Temperature)
         Me.FRM_ThermodynamicProcess.Controls.Add(Me.LBL_VariableTankArea_Units_Caption)
-        Me.FRM_ThermodynamicProcess.Location = New System.Drawing.Point(2622, 8)
+        Me.FRM_ThermodynamicProcess.Location = New System.Drawing.Point(2516, 93)
         Me.FRM_ThermodynamicProcess.Name = "FRM_ThermodynamicProcess"
         Me.FRM_ThermodynamicProcess.Size = New System.Drawing.Size(202, 351)
         Me.FRM_ThermodynamicProcess.Text = "Thermodynamic Process"
@@ -1246,21 +1246,21 @@ Partial Class Tank_Form
         '
         Me.FRM_TransientAccuracy.Controls.Add(Me.CMB_InitialVolumeUnits)
         Me.FRM_TransientAccuracy.Controls.Add(Me.CMB_HeatUnits)
-        Me.FRM_TransientAccuracy.Location = New System.Drawing.Point(2622, 363)
+        Me.FRM_TransientAccuracy.Location = New System.Drawing.Point(2730, 8)
         Me.FRM_TransientAccuracy.Name = "FRM_TransientAccuracy"
         Me.FRM_TransientAccuracy.Size = New System.Drawing.Size(120, 76)
         Me.FRM_TransientAccuracy.Text = "Transient Accuracy"
         '
         'BTN_TransAccInfo
         '
-        Me.BTN_TransAccInfo.Location = New System.Drawing.Point(2622, 443)
+        Me.BTN_TransAccInfo.Location = New System.Drawing.Point(2730, 88)
         Me.BTN_TransAccInfo.Name = "BTN_TransAccInfo"
         Me.BTN_TransAccInfo.Size = New System.Drawing.Size(85, 25)
         Me.BTN_TransAccInfo.Text = "Trans Acc Info"
         '
         'CMB_Known_Initially
         '
-        Me.CMB_Known_Initially.Location = New System.Drawing.Point(2622, 472)
+        Me.CMB_Known_Initially.Location = New System.Drawing.Point(2730, 117)
         Me.CMB_Known_Initially.Name = "CMB_Known_Initially"
         Me.CMB_Known_Initially.Size = New System.Drawing.Size(100, 21)
         '
@@ -1375,9 +1375,9 @@ Partial Class Tank_Form
         '
         'FRM_TransientData
         '
+        Me.FRM_TransientData.Controls.Add(Me.TAB_TransientData)
         Me.FRM_TransientData.Controls.Add(Me.OPT_AbsoluteTransient_Relative)
         Me.FRM_TransientData.Controls.Add(Me.OPT_AbsoluteTransient_Absolute)
-        Me.FRM_TransientData.Controls.Add(Me.TAB_TransientData)
         Me.FRM_TransientData.Location = New System.Drawing.Point(8, 82)
         Me.FRM_TransientData.Name = "FRM_TransientData"
         Me.FRM_TransientData.Size = New System.Drawing.Size(476, 401)
@@ -1385,7 +1385,7 @@ Partial Class Tank_Form
         '
         'OPT_AbsoluteTransient_Relative
         '
-        Me.OPT_AbsoluteTransient_Relative.Location = New System.Drawing.Point(8, 20)
+        Me.OPT_AbsoluteTransient_Relative.Location = New System.Drawing.Point(8, 351)
         Me.OPT_AbsoluteTransient_Relative.Name = "OPT_AbsoluteTransient_Relative"
         Me.OPT_AbsoluteTransient_Relative.Size = New System.Drawing.Size(170, 18)
         Me.OPT_AbsoluteTransient_Relative.Text = "Relative To Steady-State Val&ue"
@@ -1393,7 +1393,7 @@ Partial Class Tank_Form
         '
         'OPT_AbsoluteTransient_Absolute
         '
-        Me.OPT_AbsoluteTransient_Absolute.Location = New System.Drawing.Point(8, 42)
+        Me.OPT_AbsoluteTransient_Absolute.Location = New System.Drawing.Point(8, 373)
         Me.OPT_AbsoluteTransient_Absolute.Name = "OPT_AbsoluteTransient_Absolute"
         Me.OPT_AbsoluteTransient_Absolute.Size = New System.Drawing.Size(170, 18)
         Me.OPT_AbsoluteTransient_Absolute.Text = "Absolute Val&ues"
@@ -1402,7 +1402,7 @@ Partial Class Tank_Form
         'TAB_TransientData
         '
         Me.TAB_TransientData.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.TAB_TransientData_FirstTransient, Me.TAB_TransientData_SecondTransient})
-        Me.TAB_TransientData.Location = New System.Drawing.Point(8, 64)
+        Me.TAB_TransientData.Location = New System.Drawing.Point(8, 20)
         Me.TAB_TransientData.Name = "TAB_TransientData"
         Me.TAB_TransientData.Size = New System.Drawing.Size(460, 327)
         '
@@ -1484,11 +1484,11 @@ Partial Class Tank_Form
         '
         'FRM_Event
         '
+        Me.FRM_Event.Controls.Add(Me.TAB_Event)
         Me.FRM_Event.Controls.Add(Me.OPT_StartTransient_DualSequential)
         Me.FRM_Event.Controls.Add(Me.OPT_StartTransient_Single)
         Me.FRM_Event.Controls.Add(Me.OPT_StartTransient_Time)
         Me.FRM_Event.Controls.Add(Me.OPT_StartTransient_DualCyclic)
-        Me.FRM_Event.Controls.Add(Me.TAB_Event)
         Me.FRM_Event.Location = New System.Drawing.Point(496, 8)
         Me.FRM_Event.Name = "FRM_Event"
         Me.FRM_Event.Size = New System.Drawing.Size(224, 484)
@@ -1496,7 +1496,7 @@ Partial Class Tank_Form
         '
         'OPT_StartTransient_DualSequential
         '
-        Me.OPT_StartTransient_DualSequential.Location = New System.Drawing.Point(8, 20)
+        Me.OPT_StartTransient_DualSequential.Location = New System.Drawing.Point(8, 390)
         Me.OPT_StartTransient_DualSequential.Name = "OPT_StartTransient_DualSequential"
         Me.OPT_StartTransient_DualSequential.Size = New System.Drawing.Size(170, 18)
         Me.OPT_StartTransient_DualSequential.Text = "Dual Event Se&quential"
@@ -1504,7 +1504,7 @@ Partial Class Tank_Form
         '
         'OPT_StartTransient_Single
         '
-        Me.OPT_StartTransient_Single.Location = New System.Drawing.Point(8, 42)
+        Me.OPT_StartTransient_Single.Location = New System.Drawing.Point(8, 412)
         Me.OPT_StartTransient_Single.Name = "OPT_StartTransient_Single"
         Me.OPT_StartTransient_Single.Size = New System.Drawing.Size(170, 18)
         Me.OPT_StartTransient_Single.Text = "&Single Event"
@@ -1512,7 +1512,7 @@ Partial Class Tank_Form
         '
         'OPT_StartTransient_Time
         '
-        Me.OPT_StartTransient_Time.Location = New System.Drawing.Point(8, 64)
+        Me.OPT_StartTransient_Time.Location = New System.Drawing.Point(8, 434)
         Me.OPT_StartTransient_Time.Name = "OPT_StartTransient_Time"
         Me.OPT_StartTransient_Time.Size = New System.Drawing.Size(170, 18)
         Me.OPT_StartTransient_Time.Text = "T&ime"
@@ -1520,7 +1520,7 @@ Partial Class Tank_Form
         '
         'OPT_StartTransient_DualCyclic
         '
-        Me.OPT_StartTransient_DualCyclic.Location = New System.Drawing.Point(8, 86)
+        Me.OPT_StartTransient_DualCyclic.Location = New System.Drawing.Point(8, 456)
         Me.OPT_StartTransient_DualCyclic.Name = "OPT_StartTransient_DualCyclic"
         Me.OPT_StartTransient_DualCyclic.Size = New System.Drawing.Size(170, 18)
         Me.OPT_StartTransient_DualCyclic.Text = "Dual Event C&yclic"
@@ -1529,7 +1529,7 @@ Partial Class Tank_Form
         'TAB_Event
         '
         Me.TAB_Event.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.TAB_Event_FirstEvent, Me.TAB_Event_SecondEvent})
-        Me.TAB_Event.Location = New System.Drawing.Point(8, 108)
+        Me.TAB_Event.Location = New System.Drawing.Point(8, 20)
         Me.TAB_Event.Name = "TAB_Event"
         Me.TAB_Event.Size = New System.Drawing.Size(208, 366)
         '
@@ -1711,7 +1711,7 @@ Partial Class Tank_Form
         'SSTab
         '
         Me.SSTab.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.SSTabPage1})
-        Me.SSTab.Location = New System.Drawing.Point(2836, 8)
+        Me.SSTab.Location = New System.Drawing.Point(772, 8)
         Me.SSTab.Name = "SSTab"
         Me.SSTab.Size = New System.Drawing.Size(208, 130)
         '
@@ -2032,42 +2032,42 @@ Partial Class Tank_Form
         'FRM_InitialConditions
         '
         Me.FRM_InitialConditions.Controls.Add(Me.FRM_FiniteTankParameters)
-        Me.FRM_InitialConditions.Location = New System.Drawing.Point(2836, 142)
+        Me.FRM_InitialConditions.Location = New System.Drawing.Point(2730, 142)
         Me.FRM_InitialConditions.Name = "FRM_InitialConditions"
         Me.FRM_InitialConditions.Size = New System.Drawing.Size(234, 215)
         Me.FRM_InitialConditions.Text = "Initial Conditions"
         '
         'OPT_InitialCondition_Known
         '
-        Me.OPT_InitialCondition_Known.Location = New System.Drawing.Point(2836, 361)
+        Me.OPT_InitialCondition_Known.Location = New System.Drawing.Point(2730, 361)
         Me.OPT_InitialCondition_Known.Name = "OPT_InitialCondition_Known"
         Me.OPT_InitialCondition_Known.Size = New System.Drawing.Size(170, 18)
         Me.OPT_InitialCondition_Known.Text = "Initial Condition Known"
         '
         'OPT_InitialCondition_SS
         '
-        Me.OPT_InitialCondition_SS.Location = New System.Drawing.Point(2836, 383)
+        Me.OPT_InitialCondition_SS.Location = New System.Drawing.Point(2730, 383)
         Me.OPT_InitialCondition_SS.Name = "OPT_InitialCondition_SS"
         Me.OPT_InitialCondition_SS.Size = New System.Drawing.Size(170, 18)
         Me.OPT_InitialCondition_SS.Text = "Initial Condition SS"
         '
         'LBL_HeatUnits
         '
-        Me.LBL_HeatUnits.Location = New System.Drawing.Point(2836, 405)
+        Me.LBL_HeatUnits.Location = New System.Drawing.Point(2730, 405)
         Me.LBL_HeatUnits.Name = "LBL_HeatUnits"
         Me.LBL_HeatUnits.Size = New System.Drawing.Size(150, 17)
         Me.LBL_HeatUnits.Text = "Heat Units"
         '
         'OPT_TransAcc_High
         '
-        Me.OPT_TransAcc_High.Location = New System.Drawing.Point(2836, 426)
+        Me.OPT_TransAcc_High.Location = New System.Drawing.Point(2730, 426)
         Me.OPT_TransAcc_High.Name = "OPT_TransAcc_High"
         Me.OPT_TransAcc_High.Size = New System.Drawing.Size(170, 18)
         Me.OPT_TransAcc_High.Text = "Trans Acc High"
         '
         'OPT_TransAcc_Standard
         '
-        Me.OPT_TransAcc_Standard.Location = New System.Drawing.Point(2836, 448)
+        Me.OPT_TransAcc_Standard.Location = New System.Drawing.Point(2730, 448)
         Me.OPT_TransAcc_Standard.Name = "OPT_TransAcc_Standard"
         Me.OPT_TransAcc_Standard.Size = New System.Drawing.Size(170, 18)
         Me.OPT_TransAcc_Standard.Text = "Trans Acc Standard"
@@ -2086,6 +2086,8 @@ Partial Class Tank_Form
         '
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(1000, 595)
+        Me.Controls.Add(Me.TAB_Specs)
+        Me.Controls.Add(Me.SSTab)
         Me.Controls.Add(Me.LBL_TransientType)
         Me.Controls.Add(Me.FRM_TankGeometry)
         Me.Controls.Add(Me.BTN_EditAreaGrid)
@@ -2113,12 +2115,10 @@ Partial Class Tank_Form
         Me.Controls.Add(Me.TXT_TankHeight)
         Me.Controls.Add(Me.CMB_TankHeightUnits)
         Me.Controls.Add(Me.IMG_ReservoirDiagram)
-        Me.Controls.Add(Me.TAB_Specs)
         Me.Controls.Add(Me.FRM_ThermodynamicProcess)
         Me.Controls.Add(Me.FRM_TransientAccuracy)
         Me.Controls.Add(Me.BTN_TransAccInfo)
         Me.Controls.Add(Me.CMB_Known_Initially)
-        Me.Controls.Add(Me.SSTab)
         Me.Controls.Add(Me.FRM_InitialConditions)
         Me.Controls.Add(Me.OPT_InitialCondition_Known)
         Me.Controls.Add(Me.OPT_InitialCondition_SS)

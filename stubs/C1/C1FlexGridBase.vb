@@ -3,7 +3,6 @@
 ' selects and edits cells, and raises the grid events the program handles.
 
 Imports System.ComponentModel
-Imports System.Drawing.Drawing2D
 
 Namespace C1.Win.C1FlexGrid
 
@@ -37,6 +36,7 @@ Namespace C1.Win.C1FlexGrid
         Private _editRow As Integer = -1
         Private _editCol As Integer = -1
         Private _finishing As Boolean
+        Private ReadOnly _hookedEditors As New HashSet(Of Control)
 
         ' Mouse gestures.
         Private _resizeCol As Integer = -1
@@ -321,6 +321,8 @@ Namespace C1.Win.C1FlexGrid
         Friend UserResizeColumns As Boolean = True
         Friend UserResizeRows As Boolean
         Friend Editing As Boolean = True
+        Friend BigSelection As Boolean = True
+        Friend RangeSelection As Boolean = True
 
 #End Region
 
@@ -1527,6 +1529,11 @@ Namespace C1.Win.C1FlexGrid
             Dim ed As Control
             If custom IsNot Nothing Then
                 ed = custom
+                If _hookedEditors.Add(ed) Then
+                    AddHandler ed.KeyDown, AddressOf Editor_KeyDown
+                    AddHandler ed.TextChanged, AddressOf Editor_TextChanged
+                    AddHandler ed.Leave, AddressOf Editor_Leave
+                End If
                 If Not Controls.Contains(ed) Then Controls.Add(ed)
                 ed.Text = GetDataText(row, col)
             ElseIf list <> "" Then
@@ -1643,7 +1650,8 @@ Namespace C1.Win.C1FlexGrid
                 e.Handled = True
                 Return
             End If
-            Dim dropped = _activeEditor Is _comboEditor AndAlso _comboEditor.DroppedDown
+            Dim activeCombo = TryCast(_activeEditor, ComboBox)
+            Dim dropped = activeCombo IsNot Nothing AndAlso activeCombo.DroppedDown
             Select Case e.KeyCode
                 Case Keys.Escape
                     FinishEditing(True)
@@ -1679,7 +1687,8 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub Editor_Leave(sender As Object, e As EventArgs)
-            If _activeEditor IsNot Nothing AndAlso sender Is _activeEditor AndAlso Not _comboEditor.DroppedDown Then FinishEditing(False)
+            Dim combo = TryCast(sender, ComboBox)
+            If _activeEditor IsNot Nothing AndAlso sender Is _activeEditor AndAlso (combo Is Nothing OrElse Not combo.DroppedDown) Then FinishEditing(False)
         End Sub
 
         Private Sub Combo_DropDownClosed(sender As Object, e As EventArgs)
@@ -1828,6 +1837,9 @@ Namespace C1.Win.C1FlexGrid
         End Function
 
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            Dim where = HitTest(e.X, e.Y)
+            _mouseRow = where.Row
+            _mouseCol = where.Column
             Dim be As New BeforeMouseDownEventArgs(e)
             RaiseEvent BeforeMouseDown(Me, be)
             If be.Cancel Then
@@ -1864,12 +1876,12 @@ Namespace C1.Win.C1FlexGrid
                 Case HitTestTypeEnum.ColumnHeader
                     _dragStart = e.Location
                     If AllowDragging = AllowDraggingEnum.Columns OrElse AllowDragging = AllowDraggingEnum.Both Then _dragCol = ht.Column
-                    If SortOnHeaderClick Then Return
+                    If SortOnHeaderClick OrElse Not BigSelection Then Return
                     If RowList.Count > _fixedRows Then SetCursor(_fixedRows, ht.Column, RowList.Count - 1, ht.Column, False)
                 Case HitTestTypeEnum.RowHeader
                     _dragStart = e.Location
                     If AllowDragging = AllowDraggingEnum.Rows OrElse AllowDragging = AllowDraggingEnum.Both OrElse DragMode = DragModeEnum.Automatic Then _dragRow = ht.Row
-                    If ColList.Count > _fixedCols Then SetCursor(ht.Row, _fixedCols, ht.Row, ColList.Count - 1, False)
+                    If BigSelection AndAlso ColList.Count > _fixedCols Then SetCursor(ht.Row, _fixedCols, ht.Row, ColList.Count - 1, False)
                 Case HitTestTypeEnum.Cell
                     ' The outline box toggles its node.
                     Dim rowObj = RowList(ht.Row)
@@ -1902,11 +1914,11 @@ Namespace C1.Win.C1FlexGrid
                         SetCursor(ht.Row, ht.Column, ht.Row, ht.Column, True)
                         RaiseEvent SelChange(Me, EventArgs.Empty)
                         Invalidate()
-                    ElseIf (ModifierKeys And Keys.Shift) <> 0 Then
+                    ElseIf (ModifierKeys And Keys.Shift) <> 0 AndAlso RangeSelection Then
                         SetCursor(CurRow, CurCol, ht.Row, ht.Column, True)
                     Else
                         SetCursor(ht.Row, ht.Column, ht.Row, ht.Column, True)
-                        _selecting = True
+                        _selecting = RangeSelection
                     End If
                     If ht.Row <> CurRow OrElse ht.Column <> CurCol Then Return
                     If IsCheckCell(ht.Row, ht.Column) Then

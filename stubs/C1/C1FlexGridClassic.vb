@@ -14,8 +14,11 @@ Namespace C1.Win.C1FlexGrid.Classic
         Private _columnInfo As String = ""
         Private _styleInfo As String = ""
         Private _textStyle As TextStyleSettings = TextStyleSettings.flexTextFlat
-        Private _allowBigSelection As Boolean = True
-        Private _allowSelection As Boolean = True
+
+        Public Sub New()
+            ' The Classic grid starts read-only (Editable = flexEDNone).
+            Editing = False
+        End Sub
 
 #Region "Size and cursor"
 
@@ -804,22 +807,23 @@ Namespace C1.Win.C1FlexGrid.Classic
 
 #Region "Selection"
 
+        ''' <summary>Whether clicking a header selects its whole row or column.</summary>
         Public Property AllowBigSelection As Boolean
             Get
-                Return _allowBigSelection
+                Return BigSelection
             End Get
             Set(value As Boolean)
-                _allowBigSelection = value
+                BigSelection = value
             End Set
         End Property
 
-        ''' <summary>Whether the user may select blocks of cells.</summary>
+        ''' <summary>Whether the user may select blocks of cells with the mouse.</summary>
         Public Property AllowSelection As Boolean
             Get
-                Return _allowSelection
+                Return RangeSelection
             End Get
             Set(value As Boolean)
-                _allowSelection = value
+                RangeSelection = value
             End Set
         End Property
 

@@ -581,41 +581,61 @@ Namespace C1.C1Preview.Export
                 End Using
             End If
             ' Print the document into page pictures.
+            Const dpi As Integer = 150
             Dim oldController = doc.PrintController
-            Dim controller As New PreviewPrintController
-            Dim pages As PreviewPageInfo()
+            Dim controller As New PagePictureController(dpi)
             Try
                 doc.PrintController = controller
                 doc.Print()
-                pages = controller.GetPreviewPageInfo()
             Finally
                 doc.PrintController = oldController
             End Try
-            Const dpi As Integer = 150
             Dim images As New List(Of Tuple(Of Byte(), Integer, Integer, Double, Double))
-            For Each p In pages
-                Dim sizeIn = p.PhysicalSize ' hundredths of an inch
-                Dim w = Math.Max(1, CInt(sizeIn.Width / 100.0 * dpi))
-                Dim h = Math.Max(1, CInt(sizeIn.Height / 100.0 * dpi))
-                Using bmp As New Bitmap(w, h)
-                    bmp.SetResolution(dpi, dpi)
-                    Using g = Graphics.FromImage(bmp)
-                        g.Clear(Color.White)
-                        g.DrawImage(p.Image, 0, 0, w, h)
-                    End Using
-                    Using ms As New IO.MemoryStream
-                        Dim enc = Imaging.ImageCodecInfo.GetImageEncoders().First(Function(c) c.FormatID = Imaging.ImageFormat.Jpeg.Guid)
-                        Dim prms As New Imaging.EncoderParameters(1)
-                        prms.Param(0) = New Imaging.EncoderParameter(Imaging.Encoder.Quality, If(UseCompression, 85L, 100L))
-                        bmp.Save(ms, enc, prms)
-                        images.Add(Tuple.Create(ms.ToArray(), w, h, sizeIn.Width * 0.72, sizeIn.Height * 0.72))
-                    End Using
+            For Each p In controller.Pages
+                Dim bmp = p.Item1
+                Using ms As New IO.MemoryStream
+                    Dim enc = Imaging.ImageCodecInfo.GetImageEncoders().First(Function(c) c.FormatID = Imaging.ImageFormat.Jpeg.Guid)
+                    Dim prms As New Imaging.EncoderParameters(1)
+                    prms.Param(0) = New Imaging.EncoderParameter(Imaging.Encoder.Quality, If(UseCompression, 85L, 100L))
+                    bmp.Save(ms, enc, prms)
+                    images.Add(Tuple.Create(ms.ToArray(), bmp.Width, bmp.Height, p.Item2.Width * 0.72, p.Item2.Height * 0.72))
                 End Using
-                p.Image.Dispose()
+                bmp.Dispose()
             Next
             WritePdf(fileName, images)
             If Preview Then Process.Start(New ProcessStartInfo(fileName) With {.UseShellExecute = True})
         End Sub
+
+        ''' <summary>Collects each printed page as a white bitmap the document draws on (sizes in hundredths of an inch).</summary>
+        Private Class PagePictureController
+            Inherits PrintController
+            Private ReadOnly _dpi As Integer
+            Private _graphics As Graphics
+            Friend ReadOnly Pages As New List(Of Tuple(Of Bitmap, Size))
+
+            Friend Sub New(dpi As Integer)
+                _dpi = dpi
+            End Sub
+
+            Public Overrides Function OnStartPage(document As PrintDocument, e As PrintPageEventArgs) As Graphics
+                Dim size = e.PageBounds.Size
+                Dim bmp As New Bitmap(Math.Max(1, CInt(size.Width / 100.0 * _dpi)), Math.Max(1, CInt(size.Height / 100.0 * _dpi)))
+                bmp.SetResolution(_dpi, _dpi)
+                Pages.Add(Tuple.Create(bmp, size))
+                _graphics = Graphics.FromImage(bmp)
+                _graphics.Clear(Color.White)
+                ' The document draws in hundredths of an inch, as on a printer.
+                _graphics.PageUnit = GraphicsUnit.Pixel
+                _graphics.ScaleTransform(_dpi / 100.0F, _dpi / 100.0F)
+                Return _graphics
+            End Function
+
+            Public Overrides Sub OnEndPage(document As PrintDocument, e As PrintPageEventArgs)
+                _graphics.Dispose()
+                _graphics = Nothing
+                MyBase.OnEndPage(document, e)
+            End Sub
+        End Class
 
         ''' <summary>A PDF with one JPEG picture filling each page.</summary>
         Private Shared Sub WritePdf(fileName As String, images As List(Of Tuple(Of Byte(), Integer, Integer, Double, Double)))

@@ -106,6 +106,7 @@ Namespace C1.Win.C1Ribbon
 
         Public Sub New()
             MyBase.New(New TrackBar With {.AutoSize = False, .Height = 20, .TickStyle = TickStyle.None, .Minimum = 0, .Maximum = 100})
+            AutoSize = False
             AddHandler Slider.ValueChanged, Sub(s, e) RaiseEvent ValueChanged(Me, EventArgs.Empty)
         End Sub
 

@@ -76,15 +76,6 @@ Namespace C1.Win.C1FlexGrid
                 If Grid IsNot Nothing Then Grid.LayoutChanged()
             End Set
         End Property
-
-        Public Property UserData As Object
-            Get
-                Return UserDataValue
-            End Get
-            Set(value As Object)
-                UserDataValue = value
-            End Set
-        End Property
     End Class
 
     Public Class Row
@@ -104,16 +95,6 @@ Namespace C1.Win.C1FlexGrid
                 If Grid Is Nothing Then Return -1
                 Return Grid.RowList.IndexOf(Me)
             End Get
-        End Property
-
-        Public Property Height As Integer
-            Get
-                Return Size
-            End Get
-            Set(value As Integer)
-                Size = value
-                If Grid IsNot Nothing Then Grid.LayoutChanged()
-            End Set
         End Property
 
         Friend Function GetCell(col As Column, create As Boolean) As CellData
@@ -430,12 +411,6 @@ Namespace C1.Win.C1FlexGrid
         Public ReadOnly Property Row As Row
             Get
                 Return _row
-            End Get
-        End Property
-
-        Public ReadOnly Property Level As Integer
-            Get
-                Return _row.Level
             End Get
         End Property
 

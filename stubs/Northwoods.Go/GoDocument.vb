@@ -237,7 +237,9 @@ Namespace Northwoods.Go
                 If Not o.Visible Then Continue For
                 If printing AndAlso Not o.Printable Then Continue For
                 Dim pb As RectangleF = o.ExpandPaintBounds(o.Bounds, view)
-                pb.Inflate(2, 2)
+                ' Objects may draw marks a little outside their bounds (labels, lock and eye icons).
+                Dim margin As Single = 64 / If(view Is Nothing, 1, Math.Max(view.DocScale, 0.0001F))
+                pb.Inflate(margin, margin)
                 If Not pb.IntersectsWith(clipRect) AndAlso Not (pb.Width = 0 OrElse pb.Height = 0) Then Continue For
                 Try
                     o.Paint(g, view)

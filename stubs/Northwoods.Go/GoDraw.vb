@@ -89,15 +89,18 @@ Namespace Northwoods.Go.Draw
             MaximizeBox = False
             MinimizeBox = False
             ShowInTaskbar = False
-            ClientSize = New Size(220, 110)
-            mSwatch.SetBounds(12, 12, 196, 28)
+            ClientSize = New Size(220, 136)
+            Dim hint As New Label() With {.Text = "Click to choose:", .AutoSize = True}
+            hint.SetBounds(12, 14, 130, 18)
+            Controls.Add(hint)
+            mSwatch.SetBounds(12, 40, 196, 28)
             mTransparent.Text = "Transparent"
-            mTransparent.SetBounds(12, 46, 196, 20)
+            mTransparent.SetBounds(12, 74, 196, 20)
             AddHandler mTransparent.CheckedChanged, Sub(s, e) mSwatch.Enabled = Not mTransparent.Checked
             Dim ok As New Button() With {.Text = "OK", .DialogResult = DialogResult.OK}
             Dim cancel As New Button() With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
-            ok.SetBounds(52, 76, 75, 24)
-            cancel.SetBounds(133, 76, 75, 24)
+            ok.SetBounds(52, 102, 75, 24)
+            cancel.SetBounds(133, 102, 75, 24)
             Controls.Add(mSwatch)
             Controls.Add(mTransparent)
             Controls.Add(ok)

@@ -42,6 +42,8 @@ Namespace Northwoods.Go
             AllowResize = False
             AllowReshape = False
             AllowDragOut = False
+            PaintNothingScale = 0
+            PaintGreekScale = 0
             ShowHorizontalScrollBar = GoViewScrollBarVisibility.Never
             ShowVerticalScrollBar = GoViewScrollBarVisibility.Never
         End Sub

@@ -76,7 +76,7 @@ Namespace Northwoods.Go
                 mPointsChanging -= 1
             End Try
             Changed(ChangedAllPoints, 0, oldArr, old, 0, mPoints.ToArray(), nb)
-            If old <> nb AndAlso mParent IsNot Nothing Then mParent.OnChildBoundsChanged(Me, old)
+            If mParent IsNot Nothing Then mParent.OnChildBoundsChanged(Me, old)
             InvalidateViews()
         End Sub
 
@@ -417,8 +417,9 @@ Namespace Northwoods.Go
             If mImage Is Nothing Then Return
             Dim r As RectangleF = Bounds
             If Shadowed Then
-                Using b As New SolidBrush(Color.FromArgb(60, Color.Gray))
-                    g.FillRectangle(b, r.X + 4, r.Y + 4, r.Width, r.Height)
+                Dim off As SizeF = If(view Is Nothing, New SizeF(5, 5), view.ShadowOffset)
+                Using b As New SolidBrush(If(view Is Nothing, Color.FromArgb(60, Color.Gray), view.ShadowColor))
+                    g.FillRectangle(b, r.X + off.Width, r.Y + off.Height, r.Width, r.Height)
                 End Using
             End If
             Try
@@ -813,12 +814,18 @@ Namespace Northwoods.Go
             End Get
         End Property
 
+        ''' <summary>Connects a link that ends here: it is listed here and this port becomes its ToPort.</summary>
         Public Sub AddSourceLink(l As IGoLink) Implements IGoPort.AddSourceLink
-            If l IsNot Nothing AndAlso Not mSourceLinks.Contains(l) Then mSourceLinks.Add(l)
+            If l Is Nothing Then Return
+            If Not mSourceLinks.Contains(l) Then mSourceLinks.Add(l)
+            If l.ToPort IsNot Me Then l.ToPort = Me
         End Sub
 
+        ''' <summary>Connects a link that starts here: it is listed here and this port becomes its FromPort.</summary>
         Public Sub AddDestinationLink(l As IGoLink) Implements IGoPort.AddDestinationLink
-            If l IsNot Nothing AndAlso Not mDestinationLinks.Contains(l) Then mDestinationLinks.Add(l)
+            If l Is Nothing Then Return
+            If Not mDestinationLinks.Contains(l) Then mDestinationLinks.Add(l)
+            If l.FromPort IsNot Me Then l.FromPort = Me
         End Sub
 
         ''' <summary>Forgets the link; if the link still names this port at either end, that end is cleared.</summary>

@@ -160,10 +160,11 @@ Namespace Northwoods.Go
         Protected Sub PaintPath(g As Graphics, view As GoView, path As GraphicsPath)
             If Shadowed Then
                 Using m As New Matrix()
-                    m.Translate(5, 5)
+                    Dim off As SizeF = If(view Is Nothing, New SizeF(5, 5), view.ShadowOffset)
+                    m.Translate(off.Width, off.Height)
                     Using sp As GraphicsPath = CType(path.Clone(), GraphicsPath)
                         sp.Transform(m)
-                        Using sb As New SolidBrush(Color.FromArgb(80, Color.Gray))
+                        Using sb As New SolidBrush(If(view Is Nothing, Color.FromArgb(80, Color.Gray), view.ShadowColor))
                             g.FillPath(sb, sp)
                         End Using
                     End Using
@@ -409,7 +410,11 @@ Namespace Northwoods.Go
 
         Friend Sub PlaceAt(loc As PointF, view As GoView)
             Dim w As Single = 6, h As Single = 6
-            If view IsNot Nothing Then w = view.ResizeHandleWidth : h = view.ResizeHandleHeight
+            If view IsNot Nothing Then
+                Dim s As Single = Math.Max(view.DocScale, 0.0001F)
+                w = If(view.ResizeHandleWidth > 0, view.ResizeHandleWidth, 6 / s)
+                h = If(view.ResizeHandleHeight > 0, view.ResizeHandleHeight, 6 / s)
+            End If
             SetBoundsQuiet(New RectangleF(loc.X - w / 2, loc.Y - h / 2, w, h))
         End Sub
 

@@ -57,6 +57,7 @@ Namespace Northwoods.Go
         Public Sub New()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.Selectable, True)
             BackColor = Color.White
+            AllowDrop = True
             mSelection = New GoSelection(Me)
             mBackgroundLayer = New GoLayer(Nothing, Me)
             mTopLayer = New GoLayer(Nothing, Me)
@@ -919,7 +920,7 @@ Namespace Northwoods.Go
                 mSheet.SetBoundsQuiet(mDocument.Bounds)
                 mSheet.Paint(g, Me)
             End If
-            If mGrid IsNot Nothing AndAlso mGrid.Visible AndAlso mGrid.Style <> GoViewGridStyle.None Then
+            If mGrid IsNot Nothing AndAlso mGrid.Visible AndAlso mGrid.Style <> GoViewGridStyle.None AndAlso (Not mIsPrinting OrElse mGrid.Printable) Then
                 Dim st As GraphicsState = g.Save()
                 Try
                     g.SetClip(clipRect, CombineMode.Intersect)
@@ -1093,12 +1094,12 @@ Namespace Northwoods.Go
             If evt.Button = MouseButtons.None Then DoHover()
         End Sub
 
+        ''' <summary>The tool finishes its gesture (selection, move, resize) before MouseUp is raised.</summary>
         Protected Overrides Sub OnMouseUp(evt As MouseEventArgs)
-            MyBase.OnMouseUp(evt)
             RecordInput(evt, 0)
             mLastInput.DoubleClick = FirstInput.DoubleClick
-            If Not AllowMouse Then Return
-            If mTool IsNot Nothing Then mTool.DoMouseUp()
+            If AllowMouse AndAlso mTool IsNot Nothing Then mTool.DoMouseUp()
+            MyBase.OnMouseUp(evt)
         End Sub
 
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)

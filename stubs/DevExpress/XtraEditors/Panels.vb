@@ -931,23 +931,23 @@ Namespace DevExpress.XtraEditors.ButtonsPanelControl
         Public Sub New()
         End Sub
 
-'PENDING-XTRABARS        Public Sub New(caption As String, useCaption As Boolean, imageOptions As ButtonImageOptions, style As DevExpress.XtraBars.Docking2010.ButtonStyle,
-'PENDING-XTRABARS                       toolTip As String, width As Integer, enabled As Boolean, superTip As SuperToolTip,
-'PENDING-XTRABARS                       visible As Boolean, checked As Boolean, useImage As Boolean, tag As Object, groupIndex As Integer)
-'PENDING-XTRABARS            Me.Caption = caption
-'PENDING-XTRABARS            Me.UseCaption = useCaption
-'PENDING-XTRABARS            If imageOptions IsNot Nothing Then Me.ImageOptions = imageOptions
-'PENDING-XTRABARS            Me.Style = If(CInt(style) = 0, ButtonStyle.PushButton, ButtonStyle.CheckButton)
-'PENDING-XTRABARS            Me.ToolTip = toolTip
-'PENDING-XTRABARS            Me.Width = width
-'PENDING-XTRABARS            Me.Enabled = enabled
-'PENDING-XTRABARS            Me.SuperTip = superTip
-'PENDING-XTRABARS            Me.Visible = visible
-'PENDING-XTRABARS            Me.Checked = checked AndAlso Me.Style = ButtonStyle.CheckButton
-'PENDING-XTRABARS            Me.UseImage = useImage
-'PENDING-XTRABARS            Me.Tag = tag
-'PENDING-XTRABARS            Me.GroupIndex = groupIndex
-'PENDING-XTRABARS        End Sub
+        Public Sub New(caption As String, useCaption As Boolean, imageOptions As ButtonImageOptions, style As DevExpress.XtraBars.Docking2010.ButtonStyle,
+                       toolTip As String, width As Integer, enabled As Boolean, superTip As SuperToolTip,
+                       visible As Boolean, checked As Boolean, useImage As Boolean, tag As Object, groupIndex As Integer)
+            Me.Caption = caption
+            Me.UseCaption = useCaption
+            If imageOptions IsNot Nothing Then Me.ImageOptions = imageOptions
+            Me.Style = If(style = DevExpress.XtraBars.Docking2010.ButtonStyle.CheckButton, ButtonStyle.CheckButton, ButtonStyle.PushButton)
+            Me.ToolTip = toolTip
+            Me.Width = width
+            Me.Enabled = enabled
+            Me.SuperTip = superTip
+            Me.Visible = visible
+            Me.Checked = checked AndAlso Me.Style = ButtonStyle.CheckButton
+            Me.UseImage = useImage
+            Me.Tag = tag
+            Me.GroupIndex = groupIndex
+        End Sub
 
         Public ReadOnly Property Properties As IButtonProperties Implements IBaseButton.Properties
             Get
