@@ -1076,7 +1076,7 @@ Partial Friend Class AS_CostUC
 
     Private Sub TXT_Life_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Life.Leave
         ' System life must be a non-zero positive value.
-        Call CheckParameterMagnitude(TXT_Life, "System Life", 0, magnitudeValueTypeEnum.magnitudeNonZeroPositive)
+        Call CheckParameterMagnitude(TXT_Life, "System Life", 0, magnitudeValueTypeEnum.magnitudeGreaterThan)
 
     End Sub
 
@@ -1145,7 +1145,7 @@ Partial Friend Class AS_CostUC
 
     Private Sub TXT_MaxInitialCost_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_MaxInitialCost.Leave
         ' Zero is accepted here; Transfer stores it as -1.
-        Call CheckParameterMagnitude(TXT_MaxInitialCost, "Max Initial Cost", 0, magnitudeValueTypeEnum.magnitudeNonNegative)
+        Call CheckParameterMagnitude(TXT_MaxInitialCost, "Max Initial Cost", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo)
     End Sub
 
     Private Sub OPT_Strategy_GeneticAlgorithm_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Strategy_GeneticAlgorithm.CheckedChanged

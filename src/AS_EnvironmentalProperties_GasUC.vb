@@ -146,8 +146,8 @@ Partial Friend Class AS_EnvironmentalProperties_GasUC
         CheckSpecWinTemperature(TXT_STPTemperature, CMB_STPTemperatureUnits, ErrFlag, True, "")
         ' The laminar limit is checked against the turbulent value parsed from its text box, so
         ' the laminar check depends on the turbulent text as it stands.
-        CheckParameterMagnitude(TXT_Laminar, "Laminar Reynolds Number", 0, GlobalDeclarations.magnitudeValueTypeEnum.greaterthan_num, CSingle(TXT_Turbulent.Text, False, False), GlobalDeclarations.magnitudeValueTypeEnum.greaterthan_num, ErrFlag, False, True, "")
-        CheckParameterMagnitude(TXT_Turbulent, "Turbulent Reynolds Number", 0, GlobalDeclarations.magnitudeValueTypeEnum.greaterthan_num, 1, GlobalDeclarations.magnitudeValueTypeEnum.greaterthanequalto_num, ErrFlag, False, True, "")
+        CheckParameterMagnitude(TXT_Laminar, "Laminar Reynolds Number", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, CSingle(TXT_Turbulent.Text, False, False), GlobalDeclarations.magnitudeValueTypeEnum.magnitudeLessThan, ErrFlag, False, True, "")
+        CheckParameterMagnitude(TXT_Turbulent, "Turbulent Reynolds Number", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrFlag, False, True, "")
 
         If Not CloseFormFlag Then ErrFlag = True
         If ErrFlag Then DataOnCloseOK = False

@@ -57,7 +57,7 @@ Public Class AS_HeatTransferSectioningUC
         Dim isError As Boolean
 
         'Number of Heat Exchanger Thermal Sections
-        CommonControls.CheckParameterMagnitude(TXT_NumHEXThermSections, "Number of Heat Exchanger Thermal Sections", 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, 0, GlobalDeclarations.magnitudeValueTypeEnum.LessThanEqual, isError, False, True, "")
+        CommonControls.CheckParameterMagnitude(TXT_NumHEXThermSections, "Number of Heat Exchanger Thermal Sections", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, isError, False, True, "")
         If isError Then Return False
 
         With HTSectioningData

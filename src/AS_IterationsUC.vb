@@ -157,7 +157,7 @@ Friend Class AS_IterationsUC
             If CSingle(.Text, False, False) > 0 And CSingle(.Text, False, False) < 0.009999 Then
                 Dim UserResponseMsg As New Text.StringBuilder
                 UserResponseMsg.Append("The Flow Rate Relaxation of ").Append(.Text).Append(" is less than the recommended minimum value of 0.01. Are you sure you want to use ").Append(.Text).AppendLine("?")
-                Result = ShowMessage(UserResponseMsg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.NoTopic, MessageBoxDefaultButton.Button2, Nothing)
+                Result = ShowMessage(UserResponseMsg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing)
                 If Result = DialogResult.No Then
                     .Text = "0.01"
                     .SelectionStart = 0 : .SelectionLength = .Text.Length
@@ -194,7 +194,7 @@ Friend Class AS_IterationsUC
             If (CSingle(.Text, False, False) <> 0.5) And (CSingle(.Text, False, False) <> 1) Then
                 Dim UserResponseMsg As New Text.StringBuilder
                 UserResponseMsg.Append("The Pressure Relaxation of ").Append(.Text).Append(" is not equal to either of the two recommended values of 0.5 or 1. This will likely cause the model to not converge. Are you sure you want to use ").Append(.Text).AppendLine("?")
-                Result = ShowMessage(UserResponseMsg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.NoTopic, MessageBoxDefaultButton.Button2, Nothing)
+                Result = ShowMessage(UserResponseMsg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing)
                 If Result = DialogResult.No Then
                     .Text = "0.5"
                     .SelectionStart = 0 : .SelectionLength = .Text.Length
@@ -229,7 +229,7 @@ Friend Class AS_IterationsUC
             ' this should come up whether window is open or not
             MsgString = "Setting current window solution control preferences as the default will erase all previous user default settings. Are you sure you want to change the user defaults?"
             ' No is the default button, so pressing Enter leaves the user defaults untouched.
-            MsgResult = ShowMessage(MsgString, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.NoTopic, MessageBoxDefaultButton.Button2, Nothing, 0)
+            MsgResult = ShowMessage(MsgString, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, 0)
             ' get the result
             If MsgResult = DialogResult.No Then
                 Exit Sub

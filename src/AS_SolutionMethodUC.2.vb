@@ -221,7 +221,7 @@ Partial Friend Class AS_SolutionMethodUC
                 If TXT_FlowRelaxation.Enabled = True And TXT_FlowRelaxation.Visible = True Then TXT_FlowRelaxation.Focus()
             Else
                 ' Even an accepted low value must still pass the 0 to 1 inclusive range check.
-                CheckParameterMagnitude(TXT_FlowRelaxation, "Relaxation", 0, magnitudeValueTypeEnum.GT_EQ, 1, magnitudeValueTypeEnum.LT_EQ, Cancel, False, True, "")
+                CheckParameterMagnitude(TXT_FlowRelaxation, "Relaxation", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False, True, "")
                 If Cancel Then
                     ' A failed check blocks OK and the next tab change, and returns focus to the
                     ' field.
@@ -236,7 +236,7 @@ Partial Friend Class AS_SolutionMethodUC
 
 
         Else
-            CheckParameterMagnitude(TXT_FlowRelaxation, "Relaxation", 0, magnitudeValueTypeEnum.GT_EQ, 1, magnitudeValueTypeEnum.LT_EQ, Cancel, False, True, "")
+            CheckParameterMagnitude(TXT_FlowRelaxation, "Relaxation", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False, True, "")
             If Cancel Then
                 CloseFormFlag = False
                 ValidationWarningShowing = True
@@ -266,7 +266,7 @@ Partial Friend Class AS_SolutionMethodUC
                 TXT_PressureRelaxation.SelectionLength = TXT_PressureRelaxation.Text.Length
                 If TXT_PressureRelaxation.Enabled = True And TXT_PressureRelaxation.Visible = True Then TXT_PressureRelaxation.Focus()
             Else
-                CheckParameterMagnitude(TXT_PressureRelaxation, "Relaxation", 0, magnitudeValueTypeEnum.GT_EQ, 1, magnitudeValueTypeEnum.LT_EQ, Cancel, False, True, "")
+                CheckParameterMagnitude(TXT_PressureRelaxation, "Relaxation", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False, True, "")
                 If Cancel Then
                     CloseFormFlag = False
                     ValidationWarningShowing = True
@@ -276,7 +276,7 @@ Partial Friend Class AS_SolutionMethodUC
 
 
         Else
-            CheckParameterMagnitude(TXT_PressureRelaxation, "Relaxation", 0, magnitudeValueTypeEnum.GT_EQ, 1, magnitudeValueTypeEnum.LT_EQ, Cancel, False, True, "")
+            CheckParameterMagnitude(TXT_PressureRelaxation, "Relaxation", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False, True, "")
             If Cancel Then
                 CloseFormFlag = False
                 ValidationWarningShowing = True

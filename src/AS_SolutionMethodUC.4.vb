@@ -13,40 +13,40 @@ Partial Class AS_SolutionMethodUC
         ' stays open.
         CloseFormFlag = True
         Cancel = False
-        CommonControls.CheckParameterMagnitude(TXT_Flowrate_Tolerance_Absolute, "Flow Rate Tolerance", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_Flowrate_Tolerance_Absolute, "Flow Rate Tolerance", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_Pressure_Tolerance_Absolute, "Pressure Tolerance", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_Pressure_Tolerance_Absolute, "Pressure Tolerance", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_Enthalpy_Tolerance_Absolute, "Enthalpy Tolerance", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_Enthalpy_Tolerance_Absolute, "Enthalpy Tolerance", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_Concentration_Tolerance_Absolute, "Concentration", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_Concentration_Tolerance_Absolute, "Concentration", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_Flowrate_Tolerance_Relative, "Flow Rate Tolerance", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_Flowrate_Tolerance_Relative, "Flow Rate Tolerance", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_Pressure_Tolerance_Relative, "Pressure Tolerance", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_Pressure_Tolerance_Relative, "Pressure Tolerance", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_Enthalpy_Tolerance_Relative, "Enthalpy Tolerance", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_Enthalpy_Tolerance_Relative, "Enthalpy Tolerance", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_Concentration_Tolerance_Relative, "Concentration", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_Concentration_Tolerance_Relative, "Concentration", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_FlowRelaxation, "Flow Relaxation", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 1.0, magnitudeValueTypeEnum.IsNonNegative,
+        CommonControls.CheckParameterMagnitude(TXT_FlowRelaxation, "Flow Relaxation", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_PressureRelaxation, "Pressure Relaxation", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 1.0, magnitudeValueTypeEnum.IsNonNegative,
+        CommonControls.CheckParameterMagnitude(TXT_PressureRelaxation, "Pressure Relaxation", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_ResistanceRelaxation, "Resistance Relaxation", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 1.0, magnitudeValueTypeEnum.IsNonNegative,
+        CommonControls.CheckParameterMagnitude(TXT_ResistanceRelaxation, "Resistance Relaxation", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_LocalIterations, "Local Iterations", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_LocalIterations, "Local Iterations", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_LocalIterationTolerance, "Allowable Tolerance Violation", 1.0, magnitudeValueTypeEnum.IsNonNegative, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_LocalIterationTolerance, "Allowable Tolerance Violation", 1.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
         ' And binds tighter than Or, so the bracketed part reads (Recommended And index 0) Or (Not
         ' Recommended And index 1). Indexes 0, 2 and 3 always validate segment size and Mach
         ' increment, and index 1 does so only when OPT_Recommended is unchecked.
         If CMB_MethodType.SelectedIndex = 2 Or CMB_MethodType.SelectedIndex = 0 Or CMB_MethodType.SelectedIndex = 3 _
         Or (OPT_Recommended.Checked = True And CMB_MethodType.SelectedIndex = 0 Or OPT_Recommended.Checked = False And CMB_MethodType.SelectedIndex = 1) Then
-            CommonControls.CheckParameterMagnitude(TXT_LengthSegments, "Length Segment Size", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 1.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+            CommonControls.CheckParameterMagnitude(TXT_LengthSegments, "Length Segment Size", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                                 Cancel, False, True, "")
-            CommonControls.CheckParameterMagnitude(TXT_MachIncrement, "Mach Number Increment ", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 1.0, magnitudeValueTypeEnum.IsNonNegativeLogic,
+            CommonControls.CheckParameterMagnitude(TXT_MachIncrement, "Mach Number Increment ", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan,
                                                  Cancel, False, True, "")
         ElseIf CMB_MethodType.SelectedIndex = 5 Then
             ' An empty isothermal temperature is not an error here. TransferMethod marks the
@@ -63,7 +63,7 @@ Partial Class AS_SolutionMethodUC
                 End If
             End If
         End If
-        CommonControls.CheckParameterMagnitude(TXT_AutoDetect, "Iteration AutoDetect", 10.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_AutoDetect, "Iteration AutoDetect", 10.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
         'these checks have to be the first items for the next thwo limit magnitude checks:
         CheckSpecWinTemperature(TXT_MaximumTemperatureLimit, CMB_TemperatureLimitUnits, Cancel, True, "")
@@ -81,9 +81,9 @@ Partial Class AS_SolutionMethodUC
         End If
         CheckSpecWinPressure(TXT_MaximumPressureLimit, CMB_PressureLimitUnits, "Max Pressure Limit", Cancel, True)
         CheckSpecWinPressure(TXT_MinimumPressureLimit, CMB_PressureLimitUnits, "Min Pressure Limit", Cancel, True)
-        CommonControls.CheckParameterMagnitude(TXT_MaxIterations, "Number of Iterations", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_MaxIterations, "Number of Iterations", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
-        CommonControls.CheckParameterMagnitude(TXT_NumHEXThermSections, "Number of Heat Exchanger Thermal Sections", 0.0, magnitudeValueTypeEnum.IsNonNegativeLogic, 0.0, magnitudeValueTypeEnum.IsValidatedLiteral,
+        CommonControls.CheckParameterMagnitude(TXT_NumHEXThermSections, "Number of Heat Exchanger Thermal Sections", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                             Cancel, False, True, "")
         Return Not Cancel
     End Function

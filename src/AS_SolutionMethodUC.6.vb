@@ -359,5 +359,95 @@ Partial Class AS_SolutionMethodUC
 
     End Sub
 
+    ''' <summary>
+    ''' As BTN_SetAsDefault on the method tab, with the advanced parameters written as the user
+    ''' defaults.
+    ''' </summary>
+    Private Sub BTN_AdvSetAsDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_AdvSetAsDefault.Click
+        Dim solutionDataInfo As ComponentData.SolutionInfo
+
+        Try
+            If ShowMessage("Setting the current advanced parameters as the default will erase all previous user default settings. Are you sure you want to change the user defaults?", DialogType.YesNo, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button2, Nothing, MessageBoxOptions.None) = Windows.Forms.DialogResult.No Then Exit Sub
+            Cursor.Current = Cursors.WaitCursor
+
+            solutionDataInfo = SolutionMethodData.bhm
+            Call TransferSolutionData(SolutionControlDataBlock.All)
+            Call SolutionMethodData.TransferDataToExternalObjects(Section.SolutionMethod)
+            Call Write_INI_AdvancedSolutionParameters()
+            SolutionMethodData.bhm = solutionDataInfo
+
+            Cursor.Current = Cursors.Default
+        Catch ex As System.Exception
+            ShowMessage(ex, Me, "")
+        End Try
+    End Sub
+
+    Private Sub GRD_AdvancedParams_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_AdvancedParams.MouseWheel
+        With GRD_AdvancedParams
+            ' Each wheel notch scrolls three rows, whatever the size of Delta.
+            If e.Delta > 0 And .TopRow >= 1 Then
+                .TopRow = .TopRow - 3
+            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+                .TopRow = .TopRow + 3
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The method can be picked only when the user specifies it.
+    ''' </summary>
+    Private Sub OPT_Recommended_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_Recommended.CheckedChanged, OPT_UserSpecified.CheckedChanged
+        CMB_MethodType.Enabled = OPT_UserSpecified.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Enables the inputs that TransferMethod reads for the chosen method: the isothermal
+    ''' temperature, the length increment and the Mach increment.
+    ''' </summary>
+    Private Sub CMB_MethodType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMB_MethodType.SelectedIndexChanged
+        Dim Method As SolutionMethodEnum = SolutionMethodFromIndex()
+        Dim Isothermal As Boolean = (Method = SolutionMethodEnum.IsothermalPipeModel)
+        Dim ByLength As Boolean = (Method = SolutionMethodEnum.ModifiedPressureLoss OrElse Method >= SolutionMethodEnum.PressureLoss) AndAlso Method <= SolutionMethodEnum.AdiabaticSteamSolution
+        Dim ByMach As Boolean = (Method = SolutionMethodEnum.NodeEnergyBalanceMethod OrElse Method >= SolutionMethodEnum.PressureLoss) AndAlso Method <= SolutionMethodEnum.AdiabaticSteamSolution
+
+        LBL_IsothermalTemperature.Enabled = Isothermal
+        TXT_IsothermalTemperature.Enabled = Isothermal
+        CMB_IsothermalTemperatureUnits.Enabled = Isothermal
+        CHK_AllowIsothermalPipeOverride.Enabled = Isothermal
+        ' The isothermal row shares its slot with the lumped-initialization box.
+        LBL_IsothermalTemperature.Visible = Isothermal
+        TXT_IsothermalTemperature.Visible = Isothermal
+        CMB_IsothermalTemperatureUnits.Visible = Isothermal
+        CHK_AllowIsothermalPipeOverride.Visible = Isothermal
+        CHK_UseLumpedMethodFirst.Visible = Not Isothermal
+        CHK_UseLumpedMethodFirst.Enabled = ByLength Or ByMach
+
+        FRM_Control.Enabled = ByLength
+        LBL_MachIncrement.Enabled = ByMach
+        TXT_MachIncrement.Enabled = ByMach
+
+        ValidateControlInputs(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Flags the enabled method inputs that fail the checks TransferMethod and the OK checks make.
+    ''' Skipped while the panel loads.
+    ''' </summary>
+    Private Sub ValidateControlInputs(Sender As Object, EventArg As EventArgs) Handles TXT_IsothermalTemperature.TextChanged, TXT_LengthSegments.TextChanged, TXT_MachIncrement.TextChanged, TXT_NumSegments.TextChanged
+        If LoadFlag = True Then Exit Sub
+        For Each Box As TextBox In {TXT_LengthSegments, TXT_NumSegments, TXT_MachIncrement}
+            If Box.Enabled AndAlso Not ValueOK(Box.Text, 0, False, If(Box Is TXT_MachIncrement, 1, Single.MaxValue), True, ValidationDataType.Float) Then
+                ShowControlUndefinedIcon(Box, ArrowDirection.Right)
+            Else
+                HideControlUndefinedIcon(Box)
+            End If
+        Next
+        If TXT_IsothermalTemperature.Enabled AndAlso Not IsNumeric(TXT_IsothermalTemperature.Text) Then
+            ShowControlUndefinedIcon(TXT_IsothermalTemperature, ArrowDirection.Right)
+        Else
+            HideControlUndefinedIcon(TXT_IsothermalTemperature)
+        End If
+    End Sub
+
 #End Region
 End Class

@@ -593,8 +593,8 @@ Partial Friend Class AssignedFlow_Form
             CheckSpecWinEnthalpy(Me.TXT_Temperature, CMB_TemperatureUnits, UnloadFlag)
         End If
         '
-        CheckParameterMagnitude(Me.TXT_Loss, "Loss factor", 0, magnitudeValueTypeEnum.GreaterThanOrEqual, 0, magnitudeValueTypeEnum.NoLimit, UnloadFlag, False, True, "")
-        CheckParameterMagnitude(Me.TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoLimit, UnloadFlag, False, True, "")
+        CheckParameterMagnitude(Me.TXT_Loss, "Loss factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, UnloadFlag, False, True, "")
+        CheckParameterMagnitude(Me.TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, UnloadFlag, False, True, "")
         CheckGRDS_Transient(UnloadFlag)
         '
         '

@@ -605,13 +605,13 @@ Partial Friend Class AssignedPressure_Form
 
         'check design factor
         CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor",
-                                0.0, magnitudeValueTypeEnum.MagnitudeValueTypeGreaterThanValue,
-                                0.0, magnitudeValueTypeEnum.MagnitudeValueTypeAllPositiveValues, CheckDataCancelled, False, True, "")
+                                0.0, magnitudeValueTypeEnum.magnitudeGreaterThan,
+                                0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckDataCancelled, False, True, "")
 
         'check CdA
         CheckParameterMagnitude(TXT_CdA, "CdA",
-                        0.0, magnitudeValueTypeEnum.MagnitudeValueTypeGreaterThanValue,
-                        0.0, magnitudeValueTypeEnum.MagnitudeValueTypeAllPositiveValues, CheckDataCancelled, False, True, "")
+                        0.0, magnitudeValueTypeEnum.magnitudeGreaterThan,
+                        0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckDataCancelled, False, True, "")
 
         CheckGRD_PipeData(CheckDataCancelled)
         CheckGRDS_Transient(CheckDataCancelled)

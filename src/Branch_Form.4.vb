@@ -231,9 +231,9 @@ Partial Friend Class Branch_Form
         If OPT_Temperature_Temperature.Checked Then
             Call CheckSpecWinTemperature(TXT_BoundaryTemperature, CMB_BoundaryTemperatureUnits, Problem, True, "")
         Else
-            Call CheckParameterMagnitude(TXT_BoundaryTemperature, "Boundary Enthalpy", 0, magnitudeValueTypeEnum.ecZEROValue, 0, magnitudeValueTypeEnum.ecNONE, Problem, False, True, "")
+            Call CheckParameterMagnitude(TXT_BoundaryTemperature, "Boundary Enthalpy", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Problem, False, True, "")
         End If
-        Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.ecZEROValue, 0, magnitudeValueTypeEnum.ecNONE, Problem, False, True, "")
+        Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Problem, False, True, "")
         Call CheckGRD_PipeData(Problem)
         Call CheckGRDS_Transient(Problem)
         If Not CloseFormFlag Then Problem = True

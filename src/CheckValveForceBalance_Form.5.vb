@@ -20,7 +20,7 @@ Partial Public Class CheckValveForceBalance_Form
         If TXT_LengthToCG.Text.Length > 0 Then
             ' The value must be strictly positive, with no upper limit. The label text without its
             ' colon names the field in the message.
-            CommonControls.CheckParameterMagnitude(TXT_LengthToCG, LBL_LengthToCG.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+            CommonControls.CheckParameterMagnitude(TXT_LengthToCG, LBL_LengthToCG.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
             If Cancel Then
                 TXT_LengthToCG.Select()
                 Return False
@@ -28,7 +28,7 @@ Partial Public Class CheckValveForceBalance_Form
         End If
 
         If TXT_DiskArea.Text.Length > 0 Then
-            CommonControls.CheckParameterMagnitude(TXT_DiskArea, LBL_DiskArea.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+            CommonControls.CheckParameterMagnitude(TXT_DiskArea, LBL_DiskArea.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
             If Cancel Then
                 TXT_DiskArea.Select()
                 Return False
@@ -36,7 +36,7 @@ Partial Public Class CheckValveForceBalance_Form
         End If
 
         If TXT_DiskWeight.Text.Length > 0 Then
-            CommonControls.CheckParameterMagnitude(TXT_DiskWeight, LBL_DiskWeight.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+            CommonControls.CheckParameterMagnitude(TXT_DiskWeight, LBL_DiskWeight.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
             If Cancel Then
                 TXT_DiskWeight.Select()
                 Return False
@@ -45,7 +45,7 @@ Partial Public Class CheckValveForceBalance_Form
 
         If OPT_SwingCheck.Checked Then
             If TXT_DiskInertia.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_DiskInertia, LBL_DiskInertia.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_DiskInertia, LBL_DiskInertia.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
                 If Cancel Then
                     TXT_DiskInertia.Select()
                     Return False
@@ -54,7 +54,7 @@ Partial Public Class CheckValveForceBalance_Form
 
             If OPT_FluidMass_User.Checked Then
                 If TXT_FluidMass_User.Text.Length > 0 Then
-                    CommonControls.CheckParameterMagnitude(TXT_FluidMass_User, "User Specified Mass of Displaced Fluid", 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+                    CommonControls.CheckParameterMagnitude(TXT_FluidMass_User, "User Specified Mass of Displaced Fluid", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
                     If Cancel Then
                         TXT_FluidMass_User.Select()
                         Return False
@@ -64,7 +64,7 @@ Partial Public Class CheckValveForceBalance_Form
 
             If TXT_FullyOpenAngle.Text.Length > 0 Then
                 ' Θ angles accept 0 to 90 degrees, both ends included.
-                CommonControls.CheckParameterMagnitude(TXT_FullyOpenAngle, LBL_FullyOpenAngle.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.Inclusive, 90.0F, magnitudeValueTypeEnum.Inclusive, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_FullyOpenAngle, LBL_FullyOpenAngle.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 90.0F, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                 If Cancel Then
                     TXT_FullyOpenAngle.Select()
                     Return False
@@ -72,7 +72,7 @@ Partial Public Class CheckValveForceBalance_Form
             End If
 
             If TXT_FullyClosedAngle.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_FullyClosedAngle, LBL_FullyClosedAngle.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.Inclusive, 90.0F, magnitudeValueTypeEnum.Inclusive, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_FullyClosedAngle, LBL_FullyClosedAngle.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 90.0F, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                 If Cancel Then
                     TXT_FullyClosedAngle.Select()
                     Return False
@@ -245,7 +245,7 @@ Partial Public Class CheckValveForceBalance_Form
             ' Spring inputs apply to a swing check that includes a spring, and always to a
             ' translating plug.
             If TXT_SpringConstant.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_SpringConstant, LBL_SpringConstant.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_SpringConstant, LBL_SpringConstant.Text.Replace(":", ""), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
                 If Cancel Then
                     TXT_SpringConstant.Select()
                     Return False
@@ -255,7 +255,7 @@ Partial Public Class CheckValveForceBalance_Form
             If TXT_ValveClosedTorque.Text.Length > 0 Then
                 ' Zero is allowed here, unlike the spring constant. Line breaks in the label are
                 ' replaced with spaces so the message reads as one line.
-                CommonControls.CheckParameterMagnitude(TXT_ValveClosedTorque, LBL_ValveClosedTorque.Text.Replace(":", "").Replace(vbCrLf, " "), 0.0F, magnitudeValueTypeEnum.Inclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_ValveClosedTorque, LBL_ValveClosedTorque.Text.Replace(":", "").Replace(vbCrLf, " "), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
                 If Cancel Then
                     TXT_ValveClosedTorque.Select()
                     Return False
@@ -266,7 +266,7 @@ Partial Public Class CheckValveForceBalance_Form
         If GRP_ValveOrientation.AFTChecked Then
             If OPT_ValveOrientation_SpecifyAngle.Checked Then
                 If CMB_ValveOrientationAngle.Text.Length > 0 Then
-                    CommonControls.CheckParameterMagnitude(CMB_ValveOrientationAngle, "User Specified Orientation Angle", 0.0F, magnitudeValueTypeEnum.Inclusive, 90.0F, magnitudeValueTypeEnum.Inclusive, Cancel)
+                    CommonControls.CheckParameterMagnitude(CMB_ValveOrientationAngle, "User Specified Orientation Angle", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 90.0F, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                     If Cancel Then
                         CMB_ValveOrientationAngle.Select()
                         Return False
@@ -278,7 +278,7 @@ Partial Public Class CheckValveForceBalance_Form
         If CHK_SwingEnableCounterweight.Checked Then
 
             If TXT_Counterweight_CG.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_Counterweight_CG, LBL_Counterweight_CG.Text.Replace(":", "").Replace(vbCrLf, " "), 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_Counterweight_CG, LBL_Counterweight_CG.Text.Replace(":", "").Replace(vbCrLf, " "), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
                 If Cancel Then
                     TXT_Counterweight_CG.Select()
                     Return False
@@ -286,7 +286,7 @@ Partial Public Class CheckValveForceBalance_Form
             End If
 
             If TXT_Counterweight_LeverWeight.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverWeight, LBL_Counterweight_LeverWeight.Text.Replace(":", "").Replace(vbCrLf, " "), 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverWeight, LBL_Counterweight_LeverWeight.Text.Replace(":", "").Replace(vbCrLf, " "), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
                 If Cancel Then
                     TXT_Counterweight_LeverWeight.Select()
                     Return False
@@ -294,7 +294,7 @@ Partial Public Class CheckValveForceBalance_Form
             End If
 
             If TXT_Counterweight_LeverInertia.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverInertia, LBL_Counterweight_LeverInertia.Text.Replace(":", "").Replace(vbCrLf, " "), 0.0F, magnitudeValueTypeEnum.Exclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverInertia, LBL_Counterweight_LeverInertia.Text.Replace(":", "").Replace(vbCrLf, " "), 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel)
                 If Cancel Then
                     TXT_Counterweight_LeverInertia.Select()
                     Return False
@@ -304,7 +304,7 @@ Partial Public Class CheckValveForceBalance_Form
             If TXT_Counterweight_LeverAngle.Text.Length > 0 Then
                 ' The lever angle may be negative: any value from -180 to 180 degrees is accepted,
                 ' ends included.
-                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverAngle, LBL_Counterweight_LeverAngle.Text.Replace(":", "").Replace(vbCrLf, " "), -180.0F, magnitudeValueTypeEnum.Inclusive, 180.0F, magnitudeValueTypeEnum.Inclusive, Cancel)
+                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverAngle, LBL_Counterweight_LeverAngle.Text.Replace(":", "").Replace(vbCrLf, " "), -180.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 180.0F, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                 If Cancel Then
                     TXT_Counterweight_LeverAngle.Select()
                     Return False

@@ -37,11 +37,11 @@ Partial Friend Class CheckValve_Form
         End If
         ' The following code checks for changes on the form and updates
         ' the appropriate variables.
-        CheckParameterMagnitude(TXT_RestrictedArea, "Restricted Flow Area", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 0, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
+        CheckParameterMagnitude(TXT_RestrictedArea, "Restricted Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
         If XTSEnabled Then
             ' Delta reopen pressure is checked only when XTS is enabled and the field is enabled;
             ' zero is accepted.
-            If TXT_DeltaPressure.Enabled Then CheckParameterMagnitude(TXT_DeltaPressure, "Delta Reopen Pressure", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
+            If TXT_DeltaPressure.Enabled Then CheckParameterMagnitude(TXT_DeltaPressure, "Delta Reopen Pressure", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
         End If
 
         ' Error Check for variable loss grid and Cv Flag switching
@@ -49,28 +49,28 @@ Partial Friend Class CheckValve_Form
             If OPT_Loss_KConstant.Checked Then
                 ' A K loss factor may be zero, while Cv and Kv below must be strictly greater than
                 ' zero.
-                CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
             ElseIf OPT_Loss_Cv.Checked Then
-                CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
                 ' xt, FL and FD get a lower limit of 0 and an upper limit of 1, while the loss
                 ' value and inner diameter have their upper limit marked not defined.
-                CheckParameterMagnitude(TXT_xt, "Valve xt", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, errorFound, False, True, "")
-                CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, errorFound, False, True, "")
-                CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, errorFound, False, True, "")
-                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
             ElseIf OPT_Loss_KvConstant.Checked Then
-                CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
-                CheckParameterMagnitude(TXT_xt, "Valve xt", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, errorFound, False, True, "")
-                CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, errorFound, False, True, "")
-                CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, errorFound, False, True, "")
-                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 1, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, errorFound, False, True, "")
+                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
             End If
         End If
-        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 0, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
+        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
 
         CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", errorFound, True)
         CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, errorFound, True, "")
-        If TXT_UserBaseArea.Enabled = True Then CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.MagnitudeValueGreaterThan, 0, magnitudeValueTypeEnum.MagnitudeValueBankNotDefined, errorFound, False, True, "")
+        If TXT_UserBaseArea.Enabled = True Then CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, errorFound, False, True, "")
 
         ' Reset before CheckRawData so a -1 left from an earlier close attempt cannot block this
         ' one.
@@ -169,7 +169,7 @@ Partial Friend Class CheckValve_Form
             If OPT_ValveOrientation_SpecifyAngle.Checked Then
                 ' Only when a specific orientation is chosen is the angle limited to the range -90
                 ' to 90.
-                CheckParameterMagnitude(CMB_ValveOrientationAngle, "Valve Orientation Angle", -90, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, 90, magnitudeValueTypeEnum.MagnitudeValueGreaterThanOrEqualTo, errorFound, False, True, "")
+                CheckParameterMagnitude(CMB_ValveOrientationAngle, "Valve Orientation Angle", -90, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 90, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, errorFound, False, True, "")
             End If
         End If
 

@@ -104,7 +104,7 @@ Partial Module ComponentData
             SBuilder.AppendLine("The following error occurred while opening the file:")
             SBuilder.AppendLine()
             SBuilder.Append(" ", 6).AppendLine(CMDialogErrorCheck(Err.Number))
-            ShowMessage(SBuilder, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.UnDefined, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage(SBuilder, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         End If
 
@@ -136,7 +136,7 @@ Partial Module ComponentData
         If xlSheet Is Nothing Then
             FORMMDI.displayStatus(GetTrimmedScenarioName(ScenarioMgr.CurrentPathName, "Scenario: "))
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-            ShowMessage("The file you selected does not contain a sheet named 'AFT Transfer'. Please select another file.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.UnDefined, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("The file you selected does not contain a sheet named 'AFT Transfer'. Please select another file.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             xlBook.Close(False)
             XLApp.Quit()
             xlSheet = Nothing
@@ -810,7 +810,7 @@ Partial Module ComponentData
         With InfoForm
             .Text = "Object Change Log"
             .LBL_Header.Text = ""
-            If .HelpTopic = HelpSource.HelpEnum.UnDefined Then .HelpTopic = HelpSource.HelpEnum.Importing_Excel_Data
+            If .HelpTopic = HelpSource.HelpEnum.None Then .HelpTopic = HelpSource.HelpEnum.Importing_Excel_Data
             ' Errors are listed before the changes, separated by a rule of 50 equals signs.
             If ErrorCount > 0 Then
                 If .LST_Info.Items.Count > 0 Then 'Add a blank line if there are already lines in the listing

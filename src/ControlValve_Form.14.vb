@@ -204,7 +204,8 @@ Partial Class ControlValve_Form
         Next
     End Sub
 
-    Private Sub GRD_Transient_DrawCell(sender As C1FlexGrid, e As OwnerDrawCellEventArgs)
+    Private Sub GRD_Transient_DrawCell(sender As C1FlexGrid, e As OwnerDrawCellEventArgs) _
+        Handles GRD_ControlTransientData_FirstTransient.OwnerDrawCell, GRD_ControlTransientData_SecondTransient.OwnerDrawCell
         'Initialized to 2 to skip headers and first row
         Dim iFromRow As Integer = If(Not OPT_StartTransient_Time.Checked OrElse OPT_TransientParameter_Cv.Checked, 1, 2)
 
@@ -236,7 +237,8 @@ Partial Class ControlValve_Form
     ''' This shows a hint for a non-numeric transient cell, using the same first row as the drawing
     ''' and the checks.
     ''' </summary>
-    Private Sub GRD_Transient_EnterCell(sender As C1FlexGrid, e As RowColEventArgs)
+    Private Sub GRD_Transient_EnterCell(sender As C1FlexGrid, e As RowColEventArgs) _
+        Handles GRD_ControlTransientData_FirstTransient.MouseEnterCell, GRD_ControlTransientData_SecondTransient.MouseEnterCell
         '2 = skip headers and first row, 1 = skip headers
         Dim iFromRow As Integer = If(Not OPT_StartTransient_Time.Checked OrElse OPT_TransientParameter_Cv.Checked, 1, 2)
 
@@ -330,7 +332,7 @@ Partial Class ControlValve_Form
     ''' that does not parse gets the icon at the right edge, and an out-of-range value gets it at
     ''' the left.
     ''' </summary>
-    Private Sub GRD_PctOpen_Validate(sender As C1FlexGrid, E As OwnerDrawCellEventArgs)
+    Private Sub GRD_PctOpen_Validate(sender As C1FlexGrid, E As OwnerDrawCellEventArgs) Handles GRD_PctOpen.OwnerDrawCell
         Dim strTemp As String = sender.GetData(E.Row, E.Col)
         Dim ErrMsg As String = Nothing
         Dim iconSize As New Size(16, 16)
@@ -400,7 +402,7 @@ Partial Class ControlValve_Form
     ''' This repeats the CheckGRDPctOpen checks for the entered cell and shows the first failure as
     ''' a hint instead of a message box.
     ''' </summary>
-    Private Sub GRD_PctOpen_EnterCell(sender As C1FlexGrid, e As RowColEventArgs)
+    Private Sub GRD_PctOpen_EnterCell(sender As C1FlexGrid, e As RowColEventArgs) Handles GRD_PctOpen.MouseEnterCell
         Dim strTemp As String = sender.GetData(e.Row, e.Col)
         Dim ErrMsg As String = Nothing
 

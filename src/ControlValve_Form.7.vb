@@ -48,8 +48,8 @@ Partial Friend Class ControlValve_Form
         End If
 
         If OPT_ValveType_FCV.Checked Then
-            CheckParameterMagnitude(TXT_Control, "Control Flow", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 0, _
-                                 magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
+            CheckParameterMagnitude(TXT_Control, "Control Flow", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, _
+                                 magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
         ElseIf OPT_ValveType_PRV.Checked Or OPT_ValveType_PSV.Checked Then
             ' PRV and PSV share one pressure check with the units combo. FCV is checked as a flow
             ' instead.
@@ -64,18 +64,18 @@ Partial Friend Class ControlValve_Form
         If OPT_Loss_K.Checked = True Then
             ' A K loss factor of 0 is accepted, unlike Cv, Kv and the flow setpoint, which exclude
             ' 0.
-            CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeEqualOK, 0, _
-                                        magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
+            CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, _
+                                        magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
         ElseIf OPT_Loss_Cv.Checked = True Then
             If OPT_FixedLoss.Checked = True Then
 
-                CheckParameterMagnitude(TXT_LossSourceFixed, "Valve Cv", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 0, _
-                                  magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
+                CheckParameterMagnitude(TXT_LossSourceFixed, "Valve Cv", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, _
+                                  magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
                 ' Going by the enum names, xt excludes 0 and allows 1, giving 0 < xt <= 1.
-                CheckParameterMagnitude(TXT_Xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 1, _
-                                            magnitudeValueTypeEnum.magnitudeEqualOK, ThereIsABadInput, False, True, "")
-                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 1, _
-                                                   magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
+                CheckParameterMagnitude(TXT_Xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, _
+                                            magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ThereIsABadInput, False, True, "")
+                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, _
+                                                   magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
             Else
                 Dim tempI As Integer = 2
                 ' A negative result is taken to mean the table has no 100% open row. The ElseIf
@@ -98,19 +98,19 @@ Partial Friend Class ControlValve_Form
                 End If
 
                 ' The inner diameter is required even when the loss comes from the table.
-                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 1, _
-                                                   magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
+                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, _
+                                                   magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
 
             End If
         ElseIf OPT_Loss_KvConstant.Checked = True Then
             If OPT_FixedLoss.Checked = True Then
 
-                CheckParameterMagnitude(TXT_LossSourceFixed, "Valve Kv", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 0, _
-                                  magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
-                CheckParameterMagnitude(TXT_Xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 1, _
-                                            magnitudeValueTypeEnum.magnitudeEqualOK, ThereIsABadInput, False, True, "")
-                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 1, _
-                                                   magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
+                CheckParameterMagnitude(TXT_LossSourceFixed, "Valve Kv", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, _
+                                  magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
+                CheckParameterMagnitude(TXT_Xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, _
+                                            magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ThereIsABadInput, False, True, "")
+                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, _
+                                                   magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
             Else
                 Dim tempI As Integer = 2
                 If GetMaxCvFromTable(tempI) < 0 Then
@@ -129,13 +129,13 @@ Partial Friend Class ControlValve_Form
                     TAB_Specs.SelectedTab = TAB_Optional
                 End If
 
-                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeNotEqual, 1, _
-                                                   magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
+                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, _
+                                                   magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
 
             End If
         End If
         CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0 _
-        , magnitudeValueTypeEnum.magnitudeNotEqual, 0, magnitudeValueTypeEnum.magnitudeNoLimit, ThereIsABadInput, False, True, "")
+        , magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ThereIsABadInput, False, True, "")
 
         CheckGRDS_Transient(ThereIsABadInput)
         CheckGRDPctOpen(ThereIsABadInput)

@@ -446,7 +446,7 @@ Friend Class CreateMixture_Form
                 ' The hidden TXT_Check carries the edited text to CheckParameterMagnitude, which
                 ' works on a control, and the value is checked against 0 and 100.
                 TXT_Check.Text = .EditText
-                CheckParameterMagnitude(TXT_Check, "Mixture Fraction", 0#, magnitudeValueTypeEnum.Absolute, 100, magnitudeValueTypeEnum.Warning, DataReset)
+                CheckParameterMagnitude(TXT_Check, "Mixture Fraction", 0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, DataReset)
                 If DataReset Then
                     ' A rejected entry is shown as 100 and the edit is cancelled, so CPMixture
                     ' keeps its old fraction.
@@ -537,7 +537,7 @@ Friend Class CreateMixture_Form
 
         'Verify the component fraction
         Cancel = False    'Reset Flag
-        CheckParameterMagnitude(CMB_Fraction, "Fraction", 0, magnitudeValueTypeEnum.Absolute, 100, magnitudeValueTypeEnum.Warning, Cancel)
+        CheckParameterMagnitude(CMB_Fraction, "Fraction", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
         If Cancel Then Exit Sub
 
         'Get the next available fluid location

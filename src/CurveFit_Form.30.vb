@@ -463,7 +463,7 @@ Partial Friend Class CurveFit_Form
         TTController.ShowHint(args, loc)
     End Sub
 
-    Private Sub GRD_Data_Validate(sender As C1.Win.C1FlexGrid.C1FlexGrid, E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs)
+    Private Sub GRD_Data_Validate(sender As C1.Win.C1FlexGrid.C1FlexGrid, E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_Data.OwnerDrawCell
 
 
         Dim cellContent As String = sender.GetData(E.Row, E.Col)

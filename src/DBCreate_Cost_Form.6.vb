@@ -179,7 +179,7 @@ Partial Friend Class DBCreate_Cost_Form
 				s = "Value must be greater than zero."
 			End If
 			
-			ShowMessage(s, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.helpNone, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
+			ShowMessage(s, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
 			' Cancelling rejects the entry.
 			eventArgs.Cancel = True
 		End If

@@ -722,9 +722,9 @@ Friend Class DBEdit_Material_Form
 
                     Select Case getGeometryIndex()
                         Case pipeEnumData.geometryEnum.Annulus
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Outer Pipe ID", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoLimit, junk)
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Outer Pipe ID", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
                             If junk = True Then Exit Sub
-                            CheckParameterMagnitude(TXT_NonCylinder2, "Inner Pipe OD", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoLimit, junk)
+                            CheckParameterMagnitude(TXT_NonCylinder2, "Inner Pipe OD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
                             If junk = True Then Exit Sub
                             ' For an annulus, these two variables hold the outer pipe ID and the
                             ' inner pipe OD in feet, not an area and a perimeter.
@@ -740,7 +740,7 @@ Friend Class DBEdit_Material_Form
                             HydraulicDiameter = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (CrossSectionalArea - Perimeter)
 
                         Case pipeEnumData.geometryEnum.Non_Circular
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Flow Area", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoLimit, junk)
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
                             If junk = True Then Exit Sub
                             FlowArea = Convert_To_Feet_Squared(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text)
                             WettedPerimeter = Convert_To_Feet(CMB_NonCylinder2Units.Text) * CSingle(TXT_NonCylinder2.Text)
@@ -748,9 +748,9 @@ Friend Class DBEdit_Material_Form
                             ' 0.5 ft² and 2 ft give 1 ft.
                             HydraulicDiameter = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (4 * FlowArea / WettedPerimeter)
                         Case pipeEnumData.geometryEnum.Rectangle
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Duct Width", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoLimit, junk)
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Duct Width", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
                             If junk = True Then Exit Sub
-                            CheckParameterMagnitude(TXT_NonCylinder2, "Duct Height", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoLimit, junk)
+                            CheckParameterMagnitude(TXT_NonCylinder2, "Duct Height", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
                             If junk = True Then Exit Sub
                             RectangularCrossSectionalArea = Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text)
                             RectangularPerimeter = Convert_To_Feet(CMB_NonCylinder2Units.Text) * CSingle(TXT_NonCylinder2.Text)

@@ -12,7 +12,7 @@ Friend Class DBImport_Material_Form
 		Dim Cancel As Boolean = False
 		
 		' If this roughness check sets Cancel, the dialog stays open.
-		CheckParameterMagnitude(TXT_Roughness, "Roughness", 0, magnitudeValueTypeEnum.zero, 0, magnitudeValueTypeEnum.positive, Cancel, False, True, "")
+		CheckParameterMagnitude(TXT_Roughness, "Roughness", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False, True, "")
 		
 		If Cancel Then Exit Sub
 		

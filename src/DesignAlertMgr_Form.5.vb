@@ -277,10 +277,10 @@ Partial Class DesignAlertMgr_Form
         Dim Message As String
         If DesignAlertMgr.NumDesignAlertSets < 1 Then
             Message = "There are no Design Alerts to delete."
-            ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.invalid, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
         Else
             Message = "You are about to delete all existing Design Alerts. Are you sure you want to do this?"
-            returnval = ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.invalid, MessageBoxDefaultButton.Button2, Nothing, 0)
+            returnval = ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, 0)
             If returnval = DialogResult.No Then Exit Sub
             Dim NumAlerts As Integer = DesignAlertMgr.NumDesignAlertSets
             Dim counter As Integer

@@ -56,18 +56,18 @@ Friend Class DuctSize_Form
 
         End If
 
-        Call CommonControls.CheckParameterMagnitude(TXT_MaxWidth, "Maximum Width", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.Greater, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoCheck, ErrorFlag)
+        Call CommonControls.CheckParameterMagnitude(TXT_MaxWidth, "Maximum Width", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
         ' Each check runs only while ErrorFlag is still False, so at most one magnitude problem is
         ' reported.
-        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_MinWidth, "Minimum Width", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.Greater, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoCheck, ErrorFlag)
+        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_MinWidth, "Minimum Width", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
         ' Unlike maximum and minimum, the increment's lower bound uses GreaterOrEqual against 0,
         ' so zero gets through here. Maximum width is its upper bound. A zero increment is judged
         ' further down, against whether maximum and minimum differ.
-        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_IncrWidth, "Width Increment", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.GreaterOrEqual, CommonNumbers.CSingle(TXT_MaxWidth.Text), GlobalDeclarations.magnitudeValueTypeEnum.GreaterOrEqual, ErrorFlag)
+        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_IncrWidth, "Width Increment", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, CommonNumbers.CSingle(TXT_MaxWidth.Text), GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFlag)
 
-        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_MaxHeight, "Maximum Height", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.Greater, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoCheck, ErrorFlag)
-        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_MinHeight, "Minimum Height", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.Greater, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoCheck, ErrorFlag)
-        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_IncrHeight, "Height Increment", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.GreaterOrEqual, CommonNumbers.CSingle(TXT_MaxHeight.Text), GlobalDeclarations.magnitudeValueTypeEnum.GreaterOrEqual, ErrorFlag)
+        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_MaxHeight, "Maximum Height", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
+        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_MinHeight, "Minimum Height", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
+        If Not ErrorFlag Then Call CommonControls.CheckParameterMagnitude(TXT_IncrHeight, "Height Increment", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, CommonNumbers.CSingle(TXT_MaxHeight.Text), GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFlag)
 
         'Check that max is >= min
         If Not ErrorFlag Then

@@ -100,7 +100,7 @@ Friend Class DuplicateSpecial_Form
                 ' itself on each retry, so a zero increment would never reach a valid or
                 ' out-of-range number. The text is highlighted and the form stays open.
                 If CommonNumbers.CLong(CMB_Increment.Text) = 0 Then
-                    ShowMessage("Please enter a non-zero number.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.Undefined, MessageBoxDefaultButton.Button1, Nothing, 0)
+                    ShowMessage("Please enter a non-zero number.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     With CMB_Increment
                         .SelectionStart = 0
                         .SelectionLength = Len(.Text)
@@ -633,7 +633,7 @@ Friend Class DuplicateSpecial_Form
                     sb.AppendLine()
                     sb.AppendLine("Do you want to continue with the duplication using default increment values?")
                     MSG = sb.ToString()
-                    Result = ShowMessage(MSG, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.Undefined, MessageBoxDefaultButton.Button1, Nothing, 0)
+                    Result = ShowMessage(MSG, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     If Result = System.Windows.Forms.DialogResult.Yes Then
                         'use a valid increment base on the default incremental increase of a unit value
                         Call WorkspaceDup(wrkspace, True, 0, GroupCreated, True)
@@ -647,7 +647,7 @@ Friend Class DuplicateSpecial_Form
                 Case Else 'we found a conflict-free increment number, now try it and retry only if it doesn't work
                     sb.Append("The increment you specified will conflict with other existing pipe or junction numbers, and cannot be used. An increment size of ").Append(CommonStrings.ToSTR(NewIncrement)).AppendLine(" will not cause a conflict.")
                     MSG = sb.ToString()
-                    ShowMessage(MSG, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.Undefined, MessageBoxDefaultButton.Button1, Nothing, 0)
+                    ShowMessage(MSG, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     'set combobox to this number
                     With CMB_Increment
                         .Text = CommonStrings.ToSTR(NewIncrement)
@@ -791,7 +791,7 @@ Friend Class DuplicateSpecial_Form
             ElseIf ActualIncrement = 0 Then
                 'No pipe number to increment
                 MSG = "The increment you specified will conflict with other existing pipe or junction numbers, and cannot be used. A search of other valid increment ranges was not successful."
-                ShowMessage(MSG, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.Undefined, MessageBoxDefaultButton.Button1, Nothing, 0)
+                ShowMessage(MSG, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                 Return AllowRetry ' nothing has been done
 
             Else
@@ -799,7 +799,7 @@ Friend Class DuplicateSpecial_Form
                 Dim sb As New System.Text.StringBuilder()
                 sb.Append("The increment you specified will conflict with other existing pipe or junction numbers, and cannot be used. An increment size of ").Append(CommonStrings.ToSTR(ActualIncrement)).AppendLine(" will not cause a conflict.")
                 MSG = sb.ToString()
-                ShowMessage(MSG, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.Undefined, MessageBoxDefaultButton.Button1, Nothing, 0)
+                ShowMessage(MSG, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                 With CMB_Increment
                     .Text = CommonStrings.ToSTR(ActualIncrement)
                     .SelectionStart = 0

@@ -83,7 +83,7 @@ Partial Module FileIO_Mod
                             "Select User Options under the Tools menu, then select Files/File Locations to reset the backup locations.")
                 .AppendLine(DatabaseLocationNotFoundStr)
             End With
-            ShowMessage(t, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.HelpNone, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage(t, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
         End If
     End Sub
 
@@ -164,7 +164,7 @@ Read_Err:
             MessageStr = "Error reading " & INI_FileName & " Module Startup Preferences. "
             If Not String.IsNullOrEmpty(ErrString) Then MessageStr = MessageStr & vbNewLine & ErrString
 
-            ShowMessage(MessageStr, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.HelpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(MessageStr, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             FileSystem.FileClose(FileNum) ' input file
         Else
             LoadModuleStartDefaults()
@@ -318,7 +318,7 @@ Read_Err:
             MessageStr = MessageStr & AppName & " default preferences were used."
             If Not String.IsNullOrEmpty(ErrString) Then MessageStr = MessageStr & vbNewLine & ErrString
 
-            ShowMessage(MessageStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.HelpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(MessageStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             FileSystem.FileClose(InfileNum) ' input file
         Else
             PrintPageConfigsInitialize(True)

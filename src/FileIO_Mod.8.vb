@@ -206,7 +206,7 @@ BeginPrefRead:
                                 End If
                                 ' One message box is shown for each missing library, from inside
                                 ' the loop.
-                                ShowMessage(Msg.ToString, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.Unassigned, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                ShowMessage(Msg.ToString, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                             End If
                         Else
                             If DB.DBCategory = DatabaseObject.dbcategoryEnum.dbcategoryGeneratedResults Then
@@ -244,7 +244,7 @@ BeginPrefRead:
                                     Msg.Append("To eliminate this warning message")
                                     Msg.Append(" set a new User Default on the Library Browser in the Library Manager window.")
                                 End If
-                                ShowMessage(Msg.ToString, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.Unassigned, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                ShowMessage(Msg.ToString, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                 ' A cost library whose parent file is "None" is dropped: the slot
                                 ' is cleared and the count stepped back, so the next library
                                 ' reuses this slot.
@@ -267,7 +267,7 @@ BeginPrefRead:
             With infoform
                 .Text = "Libraries Added"
                 .LBL_Header.Text = "The following libraries have been added:"
-                If .HelpTopic = HelpSource.HelpEnum.Unassigned Then .HelpTopic = HelpSource.HelpEnum.Database_Manager
+                If .HelpTopic = HelpSource.HelpEnum.None Then .HelpTopic = HelpSource.HelpEnum.Database_Manager
                 ' Adds a blank separator when the list already holds lines.
                 If .LST_Info.Items.Count > 0 Then
                     .LST_Info.RENVEVIAListAdd(" ")
@@ -536,7 +536,7 @@ dbreaderror:
 toolboxerror:
         Cursor.Current = Cursors.Default
         Dim temp As String = "There was an error reading the Toolbox Preferences."
-        ShowMessage(temp, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.Unassigned, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+        ShowMessage(temp, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         Call LoadToolboxPrefDefaults(Nothing)
         ErrLocation = "Reading Toolbox Preferences"
     End Sub

@@ -148,23 +148,23 @@ Partial Class GSCMgr_Form
 
             ' Iteration counts, convergence limits and finite-difference steps use a GreaterThan
             ' test against 0, so 0 itself is rejected.
-            CommonControls.CheckParameterMagnitude(TXT_MaxIterations, .DOTCtrlData(TXT_MaxIterations.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_MaxIterations, .DOTCtrlData(TXT_MaxIterations.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
 
-            CommonControls.CheckParameterMagnitude(TXT_ConsecutiveIterations, .DOTCtrlData(TXT_ConsecutiveIterations.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
-            Call CommonControls.CheckParameterMagnitude(TXT_MaxSubIterations, .DOTCtrlData(TXT_MaxSubIterations.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
-            CommonControls.CheckParameterMagnitude(TXT_ConsecutiveSubIterations, .DOTCtrlData(TXT_ConsecutiveSubIterations.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_ConsecutiveIterations, .DOTCtrlData(TXT_ConsecutiveIterations.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
+            Call CommonControls.CheckParameterMagnitude(TXT_MaxSubIterations, .DOTCtrlData(TXT_MaxSubIterations.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_ConsecutiveSubIterations, .DOTCtrlData(TXT_ConsecutiveSubIterations.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
 
-            CommonControls.CheckParameterMagnitude(TXT_AbsoluteObjConvergence, .DOTCtrlData(TXT_AbsoluteObjConvergence.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
-            CommonControls.CheckParameterMagnitude(TXT_RelativeObjConvergence, .DOTCtrlData(TXT_RelativeObjConvergence.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_AbsoluteObjConvergence, .DOTCtrlData(TXT_AbsoluteObjConvergence.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_RelativeObjConvergence, .DOTCtrlData(TXT_RelativeObjConvergence.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
 
-            CommonControls.CheckParameterMagnitude(TXT_RelativeFiniteDifference, .DOTCtrlData(TXT_RelativeFiniteDifference.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
-            CommonControls.CheckParameterMagnitude(TXT_AbsoluteFiniteDifference, .DOTCtrlData(TXT_AbsoluteFiniteDifference.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_RelativeFiniteDifference, .DOTCtrlData(TXT_RelativeFiniteDifference.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_AbsoluteFiniteDifference, .DOTCtrlData(TXT_AbsoluteFiniteDifference.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
             ' Scaled values are optional
             If TXT_ObjScaledValue.Text <> "-1" Then
-                CommonControls.CheckParameterMagnitude(TXT_ObjScaledValue, .DOTCtrlData(TXT_ObjScaledValue.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThanOrEqual, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_ObjScaledValue, .DOTCtrlData(TXT_ObjScaledValue.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
             End If
             If TXT_DVScaledValue.Text <> "-1" Then
-                CommonControls.CheckParameterMagnitude(TXT_DVScaledValue, .DOTCtrlData(TXT_DVScaledValue.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.GreaterThanOrEqual, 0.0F, magnitudeValueTypeEnum.NotApplicable, Error1, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_DVScaledValue, .DOTCtrlData(TXT_DVScaledValue.Tag).ParamName, 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, Error1, False, True, "")
             End If
             If Error1 Then
                 DataOK = False

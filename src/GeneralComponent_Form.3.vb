@@ -48,21 +48,21 @@ Partial Friend Class GeneralComponent_Form
         '---------------------------------------
 
         Call CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0F, _
-                magnitudeValueTypeEnum.magGreaterEqual, 0.0F, magnitudeValueTypeEnum.magNoCheck, NumFailMsgs, False, True, "")
+                magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, NumFailMsgs, False, True, "")
 
 
         Call CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", NumFailMsgs, True)
         Call CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, NumFailMsgs, True, "")
 
         Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0F, _
-                  magnitudeValueTypeEnum.magGreaterThan, 0.0F, magnitudeValueTypeEnum.magNoCheck, NumFailMsgs, False, True, "")
+                  magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, NumFailMsgs, False, True, "")
 
         ' A disabled base area box is skipped, so leftover text in it never blocks OK.
         If TXT_UserBaseArea.Enabled Then
-            Call CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0F, magnitudeValueTypeEnum.magGreaterThan, 0.0F, magnitudeValueTypeEnum.magNoCheck, NumFailMsgs, False, True, "")
+            Call CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, NumFailMsgs, False, True, "")
         End If
 
-		Call CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0.0F, magnitudeValueTypeEnum.magGreaterThan, 0.0F, magnitudeValueTypeEnum.magNoCheck, NumFailMsgs, False, True, "")
+		Call CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, NumFailMsgs, False, True, "")
 
 
 

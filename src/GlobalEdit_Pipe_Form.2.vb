@@ -53,7 +53,7 @@ Partial Friend Class GlobalEdit_Pipe_Form
 
         If Not String.IsNullOrEmpty(ErrString) Then
             ErrString = ErrString & " No changes were made."
-            ShowMessage(ErrString, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.NotSet, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(ErrString, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
 
@@ -83,7 +83,7 @@ Partial Friend Class GlobalEdit_Pipe_Form
         ' Setting DialogResult to None keeps the form open when the user answers No. Button2 is
         ' the default, so pressing Enter does not discard the changes.
         If ChangesMade Then 'The user may have clicked Cancel after clicking Apply, which can be dangerous.
-            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("Are you sure you want to cancel all global changes to pipes?", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.NotSet, System.Windows.Forms.MessageBoxDefaultButton.Button2, Nothing, 0)
+            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("Are you sure you want to cancel all global changes to pipes?", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button2, Nothing, 0)
             If Response = System.Windows.Forms.DialogResult.No Then
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Exit Sub
@@ -200,7 +200,7 @@ Partial Friend Class GlobalEdit_Pipe_Form
             Dim GEInfoForm As New General_Info_Form
             With GEInfoForm
                 ' The help topic is set only when none has been assigned yet.
-                If .HelpTopic = HelpSource.HelpEnum.NotSet Then .HelpTopic = HelpSource.HelpEnum.Global_Pipe_Editing
+                If .HelpTopic = HelpSource.HelpEnum.None Then .HelpTopic = HelpSource.HelpEnum.Global_Pipe_Editing
                 .Text = "Pipe Data Change Errors"
                 .LBL_Header.Text = "List of Problem Pipes:"
                 .ShowDataWithArray(0, 0, ErrorArray, ErrorCount, True, True)

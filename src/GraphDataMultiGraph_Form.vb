@@ -331,7 +331,7 @@ Friend Class GraphDataMultiGraph_Form
     ''' Adds a graph row with its Y2 row, using the default parameter for Y1 and none for Y2.
     ''' </summary>
     Private Function AddGraphRow() As TreeListNode
-        Dim nd As TreeListNode = tvw_Params.AppendNode(New Object() {AFTDefaultParameter, "", False, False, False, False}, Nothing)
+        Dim nd As TreeListNode = tvw_Params.AppendNode(New Object() {AFTDefaultParameter, "", False, False, False, False}, CType(Nothing, TreeListNode))
         tvw_Params.AppendNode(New Object() {NoParameter, "", False, False, False, False}, nd)
         Return nd
     End Function

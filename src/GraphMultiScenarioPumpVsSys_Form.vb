@@ -2,6 +2,7 @@ Option Explicit On
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
+Imports DevExpress.XtraTreeList.Columns
 
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports DevExpress.XtraCharts.Designer.Native

@@ -93,7 +93,7 @@ TryAgain:
         ' again. The loop ends only with an accepted name or when the name prompt is cancelled.
         If Not GrpSuccess Then 'Add failed: Already exists?
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-            ShowMessage("That group name already exists. Please enter a new name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.NilNull, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("That group name already exists. Please enter a new name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             GoTo TryAgain
         End If
 		
@@ -222,7 +222,7 @@ PROC_ERR:
         If mvarCurrentGroup = 0 Then Exit Sub
 
         ' Button2 (No) is the default, so pressing Enter alone does not delete.
-        result = ShowMessage("Are you sure you want to delete the group '" & WkspGroups.Item(mvarCurrentGroup).GroupName & "'?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.NilNull, MessageBoxDefaultButton.Button2, Nothing, 0)
+        result = ShowMessage("Are you sure you want to delete the group '" & WkspGroups.Item(mvarCurrentGroup).GroupName & "'?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, 0)
 
         If result = Windows.Forms.DialogResult.No Then Exit Sub
 
@@ -305,11 +305,11 @@ TryAgain:
         ' failure and stops. Any other value continues as success.
         If RenameResult = 1 Then 'Rename failed: Already exists?
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-            ShowMessage("That group name already exists. Please enter a new name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.NilNull, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("That group name already exists. Please enter a new name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             GoTo TryAgain
         ElseIf RenameResult > 1 Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-            ShowMessage("Could not rename group.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.NilNull, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("Could not rename group.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
 

@@ -153,14 +153,14 @@ Partial Friend Class HeatExchanger_Form
                 TXT_Check.Text = GridRef.EditText
                 Select Case eventArgs.Col
                     Case 1
-                        CheckParameterMagnitude(TXT_Check, "Diameter", 0, magnitudeValueTypeEnum.magnitudeExclusive, 0, magnitudeValueTypeEnum.magnitudeNone, CheckBool, False, True, "")
+                        CheckParameterMagnitude(TXT_Check, "Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckBool, False, True, "")
                     Case 2
-                        CheckParameterMagnitude(TXT_Check, "Multiplier", 0, magnitudeValueTypeEnum.magnitudeExclusive, 0, magnitudeValueTypeEnum.magnitudeNone, CheckBool, False, True, "")
+                        CheckParameterMagnitude(TXT_Check, "Multiplier", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckBool, False, True, "")
                     Case 3
                         If OPT_Loss_KConstant.Checked Then
                             ' The column 3 header text is used as the parameter name in any
                             ' message.
-                            CheckParameterMagnitude(TXT_Check, GridRef.TextMatrix(0, 3), 0, magnitudeValueTypeEnum.magnitudeExclusive, 0, magnitudeValueTypeEnum.magnitudeNone, CheckBool, False, True, "")
+                            CheckParameterMagnitude(TXT_Check, GridRef.TextMatrix(0, 3), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckBool, False, True, "")
                         End If
                 End Select
                 ' CheckBool comes back True for a value that failed its check, and that cancels

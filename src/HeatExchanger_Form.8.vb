@@ -37,25 +37,25 @@ Partial Friend Class HeatExchanger_Form
 		
 		' Loss is checked with ValueMin where the other fields use Above, so its lower bound is
 		' handled differently.
-		CheckParameterMagnitude(TXT_Loss, GetLanguageString(INT_CALCS_CUSTOM_IniSt_LBL_LOSS) & " " & LBL_UnitsNone(), 0, magnitudeValueTypeEnum.ValueMin, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
+		CheckParameterMagnitude(TXT_Loss, GetLanguageString(INT_CALCS_CUSTOM_IniSt_LBL_LOSS) & " " & LBL_UnitsNone(), 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
 		Junction_Mod.CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, GetLanguageString(INT_CALCS_CUSTOM_IniSt_LBL_INITP), ErrorFlag, True)
 		
 		Junction_Mod.CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ErrorFlag, True, "")
 		' Disabled fields are skipped, so values that do not apply to the current options never
 		' block closing.
-		If TXT_ConstantOverallU.Enabled Then CheckParameterMagnitude(TXT_ConstantOverallU, GetLanguageString(INT_HX_SPECWIN_LBL_HEATRANSCOEFF), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
+		If TXT_ConstantOverallU.Enabled Then CheckParameterMagnitude(TXT_ConstantOverallU, GetLanguageString(INT_HX_SPECWIN_LBL_HEATRANSCOEFF), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
 		If TXT_Thermal_InletTemperature.Enabled Then Junction_Mod.CheckSpecWinTemperature(TXT_Thermal_InletTemperature, CMB_ThermalUnits_InletTemperature, ErrorFlag, True, "")
-		If TXT_Thermal_SpecificHeat.Enabled Then CheckParameterMagnitude(TXT_Thermal_SpecificHeat, GetLanguageString(INT_SPECIFIC_HEAT), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_Thermal_HeatTransferArea.Enabled Then CheckParameterMagnitude(TXT_Thermal_HeatTransferArea, GetLanguageString(INT_SURFAVERY), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_Thermal_FlowRate.Enabled Then CheckParameterMagnitude(TXT_Thermal_FlowRate, GetLanguageString(INT_CALCS_CUSTOM_IniSt_MDOT), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
+		If TXT_Thermal_SpecificHeat.Enabled Then CheckParameterMagnitude(TXT_Thermal_SpecificHeat, GetLanguageString(INT_SPECIFIC_HEAT), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_Thermal_HeatTransferArea.Enabled Then CheckParameterMagnitude(TXT_Thermal_HeatTransferArea, GetLanguageString(INT_SURFAVERY), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_Thermal_FlowRate.Enabled Then CheckParameterMagnitude(TXT_Thermal_FlowRate, GetLanguageString(INT_CALCS_CUSTOM_IniSt_MDOT), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
 		
-		If TXT_ConductionCoefficient.Enabled Then CheckParameterMagnitude(TXT_ConductionCoefficient, GetLanguageString(INT_HX_SPECWIN_LBL_METALCONDCOEF), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_MetalThickness.Enabled Then CheckParameterMagnitude(TXT_MetalThickness, GetLanguageString(INT_HX_SPECWIN_LBL_METALTHICKNESS), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_RefConvectionCoefficient.Enabled Then CheckParameterMagnitude(TXT_RefConvectionCoefficient, GetLanguageString(INT_HX_SPECWIN_LBL_REFCONVECT), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_RefMassFlow.Enabled Then CheckParameterMagnitude(TXT_RefMassFlow, GetLanguageString(INT_HX_SPECWIN_LBL_REFMASSFLOW), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_RefDynamicViscosity.Enabled Then CheckParameterMagnitude(TXT_RefDynamicViscosity, GetLanguageString(INT_HX_SPECWIN_LBL_REFDYNVIS), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_ReynoldsRatioExponent.Enabled Then CheckParameterMagnitude(TXT_ReynoldsRatioExponent, GetLanguageString(INT_HX_SPECWIN_LBL_REYNOLDSRATIOEXP), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_SecondaryConvectionCoeff.Enabled Then CheckParameterMagnitude(TXT_SecondaryConvectionCoeff, GetLanguageString(INT_HX_SPECWIN_LBL_SECCONVECT), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
+		If TXT_ConductionCoefficient.Enabled Then CheckParameterMagnitude(TXT_ConductionCoefficient, GetLanguageString(INT_HX_SPECWIN_LBL_METALCONDCOEF), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_MetalThickness.Enabled Then CheckParameterMagnitude(TXT_MetalThickness, GetLanguageString(INT_HX_SPECWIN_LBL_METALTHICKNESS), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_RefConvectionCoefficient.Enabled Then CheckParameterMagnitude(TXT_RefConvectionCoefficient, GetLanguageString(INT_HX_SPECWIN_LBL_REFCONVECT), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_RefMassFlow.Enabled Then CheckParameterMagnitude(TXT_RefMassFlow, GetLanguageString(INT_HX_SPECWIN_LBL_REFMASSFLOW), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_RefDynamicViscosity.Enabled Then CheckParameterMagnitude(TXT_RefDynamicViscosity, GetLanguageString(INT_HX_SPECWIN_LBL_REFDYNVIS), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_ReynoldsRatioExponent.Enabled Then CheckParameterMagnitude(TXT_ReynoldsRatioExponent, GetLanguageString(INT_HX_SPECWIN_LBL_REYNOLDSRATIOEXP), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_SecondaryConvectionCoeff.Enabled Then CheckParameterMagnitude(TXT_SecondaryConvectionCoeff, GetLanguageString(INT_HX_SPECWIN_LBL_SECCONVECT), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
 		
 		' The controlled outlet temperature is checked only for the two controlled-discharge
 		' exchanger types.
@@ -66,9 +66,9 @@ Partial Friend Class HeatExchanger_Form
 		
 		
 		' The two design factors are always checked, whatever their enabled state.
-		CheckParameterMagnitude(TXT_DesignFactorJct, GetLanguageString(INT_HX_SPECWIN_LBL_DESIGNFACTOR), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		CheckParameterMagnitude(TXT_DesignFactorHeatTransfer, GetLanguageString(INT_HX_SPECWIN_LBL_DESIGNFACTOR), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
-		If TXT_UserBaseArea.Enabled Then CheckParameterMagnitude(TXT_UserBaseArea, GetLanguageString(INT_USER_BASE_AREA), 0, magnitudeValueTypeEnum.Above, 0, magnitudeValueTypeEnum.ValueMax, ErrorFlag, False, True, "")
+		CheckParameterMagnitude(TXT_DesignFactorJct, GetLanguageString(INT_HX_SPECWIN_LBL_DESIGNFACTOR), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		CheckParameterMagnitude(TXT_DesignFactorHeatTransfer, GetLanguageString(INT_HX_SPECWIN_LBL_DESIGNFACTOR), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
+		If TXT_UserBaseArea.Enabled Then CheckParameterMagnitude(TXT_UserBaseArea, GetLanguageString(INT_USER_BASE_AREA), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False, True, "")
 		
 		' This runs before CheckGRDS_Transient below, so keep the two in this order.
 		LoadTransientFirstRow(GRD_TransientData_FirstTransient)

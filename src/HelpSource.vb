@@ -9,6 +9,8 @@ Module HelpSource
     ''' from its XML entry, and the topic then falls back to the home URL.
     ''' </summary>
     Friend Enum HelpEnum
+        None = -1 ' no help topic (ShowMessage's default)
+        NoHelp = None
         Home
         Additional_Minor_Losses
         Annotations

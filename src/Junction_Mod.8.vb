@@ -599,7 +599,7 @@ Try_Next_Enums:
         Cursor.Current = Cursors.Default 'just makes sure we aren't stuck in an annoying hourglass
         If Not SuppressMessage Then
             TempStr = "Error reading in custom junction component '" & ValveName & "'. This component is no longer in your user data file."
-            ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.helpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
         End If
 
         VlvDBType = 0

@@ -122,13 +122,20 @@ Partial Friend Class MDI_Form
 				MNU_EditCopy()
 			Case Item Is tb_Edit_Paste, Item Is tb_Workspace_Paste
 				MNU_EditPaste(ProcessClipStrOffsetEnum.none)
-			Case Item Is tb_Edit_Delete, Item Is tb_Workspace_Delete, Item Is tb_P_Delete
+			Case Item Is tb_Edit_Delete, Item Is tb_Workspace_Delete
 				MNU_EditDelete()
-			Case Item Is tb_Edit_Duplicate, Item Is tb_Workspace_Duplicate, Item Is tb_P_Duplicate
+			Case Item Is tb_Edit_Duplicate, Item Is tb_Workspace_Duplicate
 				MNU_EditDuplicate()
+			' The workspace popup's own handlers.
+			Case Item Is tb_P_SelectAll
+				FORMWorkspace.tb_P_SelectAll_Click(sender, e)
+			Case Item Is tb_P_Delete
+				FORMWorkspace.tb_P_Delete_Click(sender, e)
+			Case Item Is tb_P_Duplicate
+				FORMWorkspace.tb_P_Duplicate_Click(sender, e)
 			Case Item Is tb_Edit_DuplicateSpecial
 				MNU_EditDuplicateSpecial()
-			Case Item Is tb_Edit_SelectAll, Item Is tb_P_SelectAll
+			Case Item Is tb_Edit_SelectAll
 				MNU_EditSelectAll()
 			Case Item Is tb_Edit_SelectSpecial, Item Is tb_P_SelectSpecial
 				MNU_EditSelectSpecial()
@@ -281,6 +288,8 @@ Partial Friend Class MDI_Form
 #End Region
 
 #Region "View"
+			Case Item Is tb_View_ShowMap
+				FORMMDIControls.tb_View_ShowMap_Click()
 			Case Item Is tb_View_Find, Item Is tb_Workspace_Find
 				MNU_ViewFind()
 			Case Item Is tb_View_Last, Item Is tb_Workspace_LastView

@@ -437,11 +437,11 @@ ErrHandler:
                 If Not String.IsNullOrEmpty(TXT_NonCylinder1.Text) And Not String.IsNullOrEmpty(TXT_NonCylinder2.Text) Then
                     Select Case getGeometryIndex()
                         Case ComponentData.eGeometry.RECTANGULAR
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Outer Pipe ID", 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNotNegative, 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNone, CheckFlag, False, True, "")
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Outer Pipe ID", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag, False, True, "")
                             ' Exits when the magnitude check sets CheckFlag, leaving the result
                             ' blank.
                             If CheckFlag Then Exit Sub
-                            CheckParameterMagnitude(TXT_NonCylinder2, "Inner Pipe OD", 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNotNegative, 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNone, CheckFlag, False, True, "")
+                            CheckParameterMagnitude(TXT_NonCylinder2, "Inner Pipe OD", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag, False, True, "")
                             If CheckFlag Then Exit Sub
                             OuterPipeID = Convert_To_Feet(CMB_NonCylinder1Units.Text) * CommonNumbers.CSingle(TXT_NonCylinder1.Text, False, False)
                             InnerPipeOD = Convert_To_Feet(CMB_NonCylinder2Units.Text) * CommonNumbers.CSingle(TXT_NonCylinder2.Text, False, False)
@@ -456,7 +456,7 @@ ErrHandler:
                             ' example, 4 in and 2 in give 2 in.
                             MainID = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (OuterPipeID - InnerPipeOD)
                         Case ComponentData.eGeometry.ROUND_DUCT
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Coil Diameter", 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNotNegative, 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNone, CheckFlag, False, True, "")
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Coil Diameter", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag, False, True, "")
                             If CheckFlag Then Exit Sub
                             FlowArea = Convert_To_Feet_Squared(CMB_NonCylinder1Units.Text) * CommonNumbers.CSingle(TXT_NonCylinder1.Text, False, False)
                             WettedPerimeter = Convert_To_Feet(CMB_NonCylinder2Units.Text) * CommonNumbers.CSingle(TXT_NonCylinder2.Text, False, False)
@@ -465,9 +465,9 @@ ErrHandler:
                             ' area text is checked for a negative value.
                             MainID = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (4 * FlowArea / WettedPerimeter)
                         Case ComponentData.eGeometry.DUCT
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Duct Width", 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNotNegative, 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNone, CheckFlag, False, True, "")
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Duct Width", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag, False, True, "")
                             If CheckFlag Then Exit Sub
-                            CheckParameterMagnitude(TXT_NonCylinder2, "Duct Height", 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNotNegative, 0, GlobalDeclarations.magnitudeValueTypeEnum.mvtNone, CheckFlag, False, True, "")
+                            CheckParameterMagnitude(TXT_NonCylinder2, "Duct Height", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag, False, True, "")
                             If CheckFlag Then Exit Sub
                             DuctWidth = Convert_To_Feet(CMB_NonCylinder1Units.Text) * CommonNumbers.CSingle(TXT_NonCylinder1.Text, False, False)
                             DuctHeight = Convert_To_Feet(CMB_NonCylinder2Units.Text) * CommonNumbers.CSingle(TXT_NonCylinder2.Text, False, False)

@@ -317,7 +317,7 @@ Partial Module Optimization_Mod
             'Use new form that has pointer to listbox rather than listbox directly
             With InfoForm
                 .Text = "Insufficient Pipe Cost Data"
-                If (.HelpTopic = HelpSource.HelpEnum.Unknown) Then
+                If (.HelpTopic = HelpSource.HelpEnum.None) Then
                     .HelpTopic = HelpSource.HelpEnum.Using_Cost_Databases
                 End If
 

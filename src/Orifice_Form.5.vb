@@ -645,12 +645,12 @@ Partial Friend Class Orifice_Form
             CheckSpecWinTemperature(TXT_BackTemperature, CMB_BackTemperatureUnits, NewError)
         End If
 
-        CommonControls.CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoLimit, NewError, False)
+        CommonControls.CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, NewError, False)
 
         If OPT_Loss_KConstant.Checked Then
-            CommonControls.CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.GreaterorEqualto, 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoLimit, NewError, False)
+            CommonControls.CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, NewError, False)
         ElseIf OPT_Loss_Cd.Checked Or OPT_Loss_Cd_Inline.Checked Then
-            CommonControls.CheckParameterMagnitude(TXT_Loss, "Discharge Coefficent", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoLimit, NewError, False)
+            CommonControls.CheckParameterMagnitude(TXT_Loss, "Discharge Coefficent", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, NewError, False)
         End If
 
         CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", NewError, True)
@@ -666,19 +666,19 @@ Partial Friend Class Orifice_Form
         End If
 
         If TXT_FlowArea.Enabled Then
-            CommonControls.CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoLimit, NewError, False)
+            CommonControls.CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, NewError, False)
             ' The flow area leave handler is run only if no earlier step has cleared
             ' CloseFormFlag.
             If CloseFormFlag Then TXT_FlowArea_Leave(TXT_FlowArea, New System.EventArgs())
         End If
 
         If TXT_R_D.Enabled Then
-            CommonControls.CheckParameterMagnitude(TXT_R_D, "R/D Ratio", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0.5, GlobalDeclarations.magnitudeValueTypeEnum.GreaterorEqualto, NewError, False)
+            CommonControls.CheckParameterMagnitude(TXT_R_D, "R/D Ratio", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0.5, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NewError, False)
         End If
-        CommonControls.CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.NoLimit, NewError, False)
+        CommonControls.CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0#, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, NewError, False)
 
         If TXT_UserBaseArea.Enabled Then
-            CommonControls.CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0.0, GlobalDeclarations.magnitudeValueTypeEnum.NoLimit, NewError, False)
+            CommonControls.CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, NewError, False)
         End If
 
         TempRawDataOverwrite = 0

@@ -172,7 +172,7 @@ Partial Friend Class Orifice_Form
         ' For a sharp orifice, a non-empty flow area is checked by magnitude. The loss box is
         ' cleared only when no flow area is entered.
         If Not String.IsNullOrEmpty(TXT_FlowArea.Text) Then
-            CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.magValueAbsoluteZero, 0, magnitudeValueTypeEnum.magValueZero, Found, False, True, "")
+            CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Found, False, True, "")
         Else
             TXT_Loss.Text = ""
         End If

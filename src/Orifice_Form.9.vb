@@ -387,7 +387,7 @@ ErrHandler:
 
         TTController.ShowHint(args, mp)
     End Sub
-    Private Sub GRD_Constants_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub GRD_Constants_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Constants.MouseEnterCell
         Dim cellText As String = CStr(sender.GetData(e.Row, e.Col))
 
         If String.IsNullOrEmpty(cellText) Then Exit Sub
@@ -401,7 +401,7 @@ ErrHandler:
             End If
         End If
     End Sub
-    Private Sub GRD_Constants_Validate(sender As C1.Win.C1FlexGrid.C1FlexGrid, E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs)
+    Private Sub GRD_Constants_Validate(sender As C1.Win.C1FlexGrid.C1FlexGrid, E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_Constants.OwnerDrawCell
         Dim cellText As String = CStr(sender.GetData(E.Row, E.Col))
         If String.IsNullOrEmpty(cellText) Then Exit Sub
         Dim iconSize = New Size(16, 16)

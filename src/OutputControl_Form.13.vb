@@ -384,4 +384,135 @@ Partial Friend Class OutputControl_Form
             End If
         Next
     End Sub
+
+    Private Sub OutputControl_Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        With BTN_OK
+            If .Visible And .Enabled Then .Focus()
+        End With
+    End Sub
+
+    Private Sub BTN_SameAsParent_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SameAsParent.Click
+        cmParam.Show(CType(sender, Control), 0, CType(sender, Control).Height)
+    End Sub
+
+    ''' <summary>
+    ''' The remarks list is used only while descriptions are shown; it then shows the current row's.
+    ''' </summary>
+    Private Sub CHK_ShowDescriptions_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CHK_ShowDescriptions.CheckStateChanged
+        LVW_OutParamDescription.Enabled = CHK_ShowDescriptions.Checked
+        If CHK_ShowDescriptions.Checked Then
+            GRD_OutputTypeParamsShown_RowColChange(GRD_OutputTypeParamsShown, New System.EventArgs())
+        Else
+            LVW_OutParamDescription.Items.Clear()
+        End If
+    End Sub
+
+    Private Sub CHK_LimitMessages_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CHK_LimitMessages.CheckStateChanged
+        CMB_MaxMessages.Enabled = CHK_LimitMessages.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Every shown parameter is selected and removed as BTN_RemoveOutputParam removes the selected
+    ''' ones.
+    ''' </summary>
+    Private Sub BTN_ClearAllOutputParams_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_ClearAllOutputParams.Click
+        With GRD_OutputTypeParamsShown
+            If .Rows <= 1 Then Exit Sub
+            For i As Integer = 1 To .Rows - 1
+                .IsSelected(i) = True
+            Next
+            .Row = 1
+        End With
+        BTN_RemoveOutputParam_Click(BTN_RemoveOutputParam, New System.EventArgs())
+    End Sub
+
+    ''' <summary>
+    ''' The current row's units are given to every shown parameter of the same units family, as an
+    ''' edit of a cost report row does, and the list is shown again.
+    ''' </summary>
+    Private Sub BTN_MakeSameUnits_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_MakeSameUnits.Click
+        Dim UnitsFamily As Integer
+        Dim NewCode As String
+        With GRD_OutputTypeParamsShown
+            If .Row <= 0 Then Exit Sub
+            UnitsFamily = .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, .Row, 0, .Row, 0)
+            If UnitsFamily < 0 Then Exit Sub
+            NewCode = GetRENVEVIAInternalUnit(UnitsFamily, .TextMatrix(.Row, outtypegridcolEnum.outtypegridcolUnits))
+        End With
+        Call SetAllUnitsForFamily(UnitsFamily, NewCode, False)
+        TBS_OutputType_Click(TBS_OutputType, New System.EventArgs())
+    End Sub
+
+    Private Sub BTN_ChangeColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_ChangeColor.Click
+        With GRD_ScenarioColors
+            ' Row 0 is the header, so it cannot be recolored.
+            If .Row <= 0 Then
+                ShowMessage("No scenario color selected yet. Please click on a color to select it.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
+                Exit Sub
+            End If
+            With FORMMDI.CMDialogColor
+                .FullOpen = True
+                If .ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
+            End With
+            SetScenarioColor(.Row, FORMMDI.CMDialogColor.Color)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' White is the color a scenario has when none is set.
+    ''' </summary>
+    Private Sub BTN_ResetColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_ResetColor.Click
+        If GRD_ScenarioColors.Row > 0 Then SetScenarioColor(GRD_ScenarioColors.Row, System.Drawing.Color.White)
+    End Sub
+
+    Private Sub BTN_ClearColors_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_ClearColors.Click
+        For i As Integer = 1 To GRD_ScenarioColors.Rows - 1
+            SetScenarioColor(i, System.Drawing.Color.White)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The color is kept in the cell data, which the OK transfer reads, and shown as the back color.
+    ''' </summary>
+    Private Sub SetScenarioColor(ByVal Row As Integer, ByVal NewColor As System.Drawing.Color)
+        With GRD_ScenarioColors
+            .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, Row, 1, Row, 1) = NewColor
+            .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, Row, 1, Row, 1) = NewColor
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The listed scenarios are preselected. On OK the grid lists the chosen ones in tree order,
+    ''' each keeping the color it had.
+    ''' </summary>
+    Private Sub BTN_SelectScenarios_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectScenarios.Click
+        Dim OldColors As New Dictionary(Of Integer, Object)
+        Dim ScenarioIndex As Integer
+        Dim SelectForm As New SelectScenario_Form
+
+        ScenarioMgr.ClearSelectedScenarios()
+        With GRD_ScenarioColors
+            For i As Integer = 1 To .Rows - 1
+                ScenarioIndex = .RowData(i)
+                OldColors(ScenarioIndex) = .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, i, 1, i, 1)
+                ScenarioMgr.AddToSelectedScenarios(ScenarioIndex)
+            Next
+        End With
+        If SelectForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+
+        With GRD_ScenarioColors
+            .Rows = 1
+            For i As Integer = 1 To ScenarioMgr.NumberOfSelectedScenarios
+                ScenarioIndex = ScenarioMgr.SelectedScenarios(i)
+                .AddItem(ScenarioMgr.Scenario(ScenarioIndex).FullPath & vbTab & vbTab)
+                .RowData(.Rows - 1) = ScenarioIndex
+                If OldColors.ContainsKey(ScenarioIndex) AndAlso TypeOf OldColors(ScenarioIndex) Is System.Drawing.Color Then
+                    SetScenarioColor(.Rows - 1, OldColors(ScenarioIndex))
+                Else
+                    SetScenarioColor(.Rows - 1, System.Drawing.Color.White)
+                End If
+            Next
+        End With
+        SizeMultiScenColorGrid()
+    End Sub
 End Class

@@ -421,7 +421,7 @@ Partial Friend Class Pipe_Form
 		Err.Clear()
 
         If Not String.IsNullOrEmpty(TXT_InnerDiameter.Text) Then
-            CheckParameterMagnitude(TXT_InnerDiameter, "Diameter", 0, magnitudeValueTypeEnum.LT_OrEq, 0, magnitudeValueTypeEnum.NoCheck, HadError, False, True, "")
+            CheckParameterMagnitude(TXT_InnerDiameter, "Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, HadError, False, True, "")
 
             If HadError Then
                 GoTo DataError

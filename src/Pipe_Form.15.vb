@@ -338,13 +338,13 @@ Partial Friend Class Pipe_Form
                     Select Case getGeometryIndex()
                         Case ePipeGeometry.Semicircular
                             Call CommonControls.CheckParameterMagnitude(TXT_NonCylinder1,
-                          "Outer Pipe ID", 0, magnitudeValueTypeEnum.MustBeGT, 0, magnitudeValueTypeEnum.NotUsed,
+                          "Outer Pipe ID", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                                                         HasErrors, False, True, "")
                             If HasErrors Then
                                 Exit Sub
                             End If
                             Call CommonControls.CheckParameterMagnitude(TXT_NonCylinder2,
-                              "Inner Pipe OD", 0, magnitudeValueTypeEnum.MustBeGT, 0, magnitudeValueTypeEnum.NotUsed,
+                              "Inner Pipe OD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                                                         HasErrors, False, True, "")
                             If HasErrors Then
                                 Exit Sub
@@ -367,7 +367,7 @@ Partial Friend Class Pipe_Form
 
                         Case ePipeGeometry.OvalCoil
                             Call CommonControls.CheckParameterMagnitude(TXT_NonCylinder1,
-                              "Coil Diameter", 0, magnitudeValueTypeEnum.MustBeGT, 0, magnitudeValueTypeEnum.NotUsed,
+                              "Coil Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                                                         HasErrors, False, True, "")
                             If HasErrors Then
                                 Exit Sub
@@ -382,13 +382,13 @@ Partial Friend Class Pipe_Form
                             Value = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (4 * Area / Perimeter)
                         Case ePipeGeometry.Duct
                             Call CommonControls.CheckParameterMagnitude(TXT_NonCylinder1,
-                              "Duct Width", 0, magnitudeValueTypeEnum.MustBeGT, 0, magnitudeValueTypeEnum.NotUsed,
+                              "Duct Width", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                                                         HasErrors, False, True, "")
                             If HasErrors Then
                                 Exit Sub
                             End If
                             Call CommonControls.CheckParameterMagnitude(TXT_NonCylinder2,
-                              "Duct Height", 0, magnitudeValueTypeEnum.MustBeGT, 0, magnitudeValueTypeEnum.NotUsed,
+                              "Duct Height", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum,
                                                                         HasErrors, False, True, "")
                             If HasErrors Then
                                 Exit Sub

@@ -466,6 +466,107 @@ Partial Friend Class Pipe_Form
         SetupCostDBAndSizeRangeSet()
     End Sub
 
+    ''' <summary>
+    ''' The sizing and cost options set the cost controls and refresh the sizing tab flag, as a
+    ''' change in the constraint list does.
+    ''' </summary>
+    Private Sub OPT_Optimize_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        OPT_Optimize_Optimize.CheckedChanged, OPT_Optimize_DoNotOptimize.CheckedChanged,
+        OPT_IncludeCost_All.CheckedChanged, OPT_IncludeCost_ReportOnly.CheckedChanged, OPT_IncludeCost_DoNotInclude.CheckedChanged
+        SetOptControls()
+        LST_Constraints_SelectedIndexChanged(LST_Constraints, New System.EventArgs())
+    End Sub
+
+    Private Sub OPT_Linking_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        OPT_Linking_NoLink.CheckedChanged, OPT_Linking_LinkBasis.CheckedChanged, OPT_Linking_LinkToPipe.CheckedChanged, OPT_Linking_DependentDesignCase.CheckedChanged
+        CMB_LinkToPipe.Enabled = OPT_Linking_LinkToPipe.Checked
+        CMB_LinkDependentToPipe.Enabled = OPT_Linking_DependentDesignCase.Checked
+    End Sub
+
+    Private Sub BTN_SelectConstraint_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_All.Click
+        ListSelect(-1, LST_Constraints, True)
+        LST_Constraints_SelectedIndexChanged(LST_Constraints, New System.EventArgs())
+    End Sub
+
+    Private Sub BTN_SelectConstraint_Invert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_Invert.Click
+        ListSelect(1, LST_Constraints, True)
+        LST_Constraints_SelectedIndexChanged(LST_Constraints, New System.EventArgs())
+    End Sub
+
+    Private Sub BTN_SelectConstraint_None_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_None.Click
+        ListSelect(0, LST_Constraints, True)
+        LST_Constraints_SelectedIndexChanged(LST_Constraints, New System.EventArgs())
+    End Sub
+
+    Private Sub OPT_SizeDefaults_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        OPT_SizeDefaults_Customize.CheckedChanged, OPT_SizeDefaults_Workspace.CheckedChanged
+        CMB_PipeThickness.Enabled = OPT_SizeDefaults_Customize.Checked
+    End Sub
+
+    Private Sub OPT_ColorDefaults_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        OPT_ColorDefaults_Customize.CheckedChanged, OPT_ColorDefaults_Workspace.CheckedChanged
+        BTN_SetColors.Enabled = OPT_ColorDefaults_Customize.Checked
+        LBL_PipeColor.Enabled = OPT_ColorDefaults_Customize.Checked
+    End Sub
+
+    ''' <summary>
+    ''' The special loss choice is optional data, so the Optional tab flag is refreshed.
+    ''' </summary>
+    Private Sub OPT_UpstreamSpecialLoss_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        OPT_UpstreamSpecialLoss_None.CheckedChanged, OPT_UpstreamSpecialLoss_UseStaticPress.CheckedChanged, OPT_UpstreamSpecialLoss_UseMomentumMix.CheckedChanged
+        CheckOptionalDataOnTab()
+    End Sub
+
+    ''' <summary>
+    ''' The calculated wavespeed follows the wall thickness, modulus and Poisson ratio: C1 is taken
+    ''' again from the restraint type and the wavespeed is recalculated.
+    ''' </summary>
+    Private Sub TXT_WallThickness_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        TXT_WallThickness.Leave, TXT_ModulusElasticity.Leave, TXT_PoissonRatio.Leave, OPT_Wavespeed_Calculated.CheckedChanged
+        CMB_RestraintType_SelectedIndexChanged(CMB_RestraintType, New System.EventArgs())
+        TXT_C1_TextChanged(TXT_C1, New System.EventArgs())
+    End Sub
+
+    ''' <summary>
+    ''' A right-button press on the caption or the number label shows the connected junction's
+    ''' popup, hidden on release; a double-click jumps to that junction.
+    ''' </summary>
+    Private Sub LBL_ConnectedJct_Upstream_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _
+        LBL_ConnectedJct_Upstream.MouseDown, LBL_Upstream.MouseDown
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            Try
+                globalToolTipShow(ComponentData.objtypesEnum.objtypeJct, CInt(LBL_ConnectedJct_Upstream.Text), LBL_ConnectedJct_Upstream, PopUpConstants.popupSelectData, False)
+            Catch ex As Exception
+                'do nothing
+            End Try
+        End If
+    End Sub
+
+    Private Sub LBL_ConnectedJct_Downstream_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _
+        LBL_ConnectedJct_Downstream.MouseDown, LBL_Downstream.MouseDown
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            Try
+                globalToolTipShow(ComponentData.objtypesEnum.objtypeJct, CInt(LBL_ConnectedJct_Downstream.Text), LBL_ConnectedJct_Downstream, PopUpConstants.popupSelectData, False)
+            Catch ex As Exception
+                'do nothing
+            End Try
+        End If
+    End Sub
+
+    Private Sub LBL_ConnectedJct_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _
+        LBL_ConnectedJct_Upstream.MouseUp, LBL_Upstream.MouseUp, LBL_ConnectedJct_Downstream.MouseUp, LBL_Downstream.MouseUp
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            globalToolTip.Hide()
+        End If
+    End Sub
+
+    Private Sub LBL_ConnectedJct_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+        LBL_ConnectedJct_Upstream.DoubleClick, LBL_ConnectedJct_Downstream.DoubleClick
+        If CType(sender, Label).Text = "None" Then Exit Sub
+        JumpToJctIndex = JctIndexFromTag(CInteger(CType(sender, Label).Text, False))
+        BTN_Jump_Click(BTN_Jump, New System.EventArgs())
+    End Sub
+
 
     ''' <summary>
     ''' Preselects material, size and type from the last pipe when UseLastPipeAsDefault is set and

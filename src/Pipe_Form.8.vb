@@ -64,7 +64,7 @@ Partial Friend Class Pipe_Form
             ' afterwards. Keep this pairing for every field checked this way. Connector pipes skip
             ' the length check, while all other pipes need a length strictly above zero.
             TempControl = TXT_Length
-            CheckParameterMagnitude(TempControl, "Pipe Length", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+            CheckParameterMagnitude(TempControl, "Pipe Length", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
             TXT_Length = TempControl
         End If
 
@@ -83,21 +83,21 @@ Partial Friend Class Pipe_Form
         TempControl = TXT_DesignFactorPipe
         ' All three design factors share one label in the message and must be strictly greater
         ' than zero.
-        CheckParameterMagnitude(TempControl, "Design Factor", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+        CheckParameterMagnitude(TempControl, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
         TXT_DesignFactorPipe = TempControl
 
         TempControl = TXT_DesignFactorPipeLosses
-        CheckParameterMagnitude(TempControl, "Design Factor", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+        CheckParameterMagnitude(TempControl, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
         TXT_DesignFactorPipeLosses = TempControl
 
         TempControl = TXT_DesignFactorHeatTransfer
-        CheckParameterMagnitude(TempControl, "Design Factor", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+        CheckParameterMagnitude(TempControl, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
         TXT_DesignFactorHeatTransfer = TempControl
 
         TempControl = TXT_HTAreaRatio
         ' Unlike the other checks, this one is handed CloseFormFlag rather than ErrorFlag. The
         ' inclusive lower bound lets a ratio of 0 pass.
-        CheckParameterMagnitude(TempControl, "Heat Transfer Area Ratio", 0, magnitudeValueTypeEnum.inclusive, 0, magnitudeValueTypeEnum.noLimit, CloseFormFlag)
+        CheckParameterMagnitude(TempControl, "Heat Transfer Area Ratio", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CloseFormFlag)
         TXT_HTAreaRatio = TempControl
 
         ' Wall thickness, modulus and Poisson ratio are only checked when the user wavespeed
@@ -105,15 +105,15 @@ Partial Friend Class Pipe_Form
         ' negative selection checks nothing.
         If OPT_Wavespeed_User.Checked Then
             TempControl = TXT_WallThickness
-            CheckParameterMagnitude(TempControl, "Wall Thickness", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+            CheckParameterMagnitude(TempControl, "Wall Thickness", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
             TXT_WallThickness = TempControl
 
             TempControl = TXT_ModulusElasticity
-            CheckParameterMagnitude(TempControl, "Modulus of Elasticity", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+            CheckParameterMagnitude(TempControl, "Modulus of Elasticity", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
             TXT_ModulusElasticity = TempControl
 
             TempControl = TXT_PoissonRatio
-            CheckParameterMagnitude(TempControl, "Poisson Ratio", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+            CheckParameterMagnitude(TempControl, "Poisson Ratio", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
             TXT_PoissonRatio = TempControl
         Else 'used another pipe material option
             If CMB_RestraintType.RENVEVIAListSelectedValue >= 0 Then
@@ -124,13 +124,13 @@ Partial Friend Class Pipe_Form
                     Case 7, 8, 9
 
                         TempControl = TXT_RockSoilModRigidity
-                        CheckParameterMagnitude(TempControl, "Modulus of Rigidity", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                        CheckParameterMagnitude(TempControl, "Modulus of Rigidity", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                         TXT_RockSoilModRigidity = TempControl
 
                     Case 10
 
                         TempControl = TXT_WavespeedIncrease
-                        CheckParameterMagnitude(TempControl, "Wavespeed Percent Increase", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                        CheckParameterMagnitude(TempControl, "Wavespeed Percent Increase", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                         TXT_WavespeedIncrease = TempControl
 
                 End Select
@@ -145,7 +145,7 @@ Partial Friend Class Pipe_Form
 
             TempControl = TXT_PartiallyFull
             ' Both ends are inclusive, so 0 and 100 percent are accepted.
-            CheckParameterMagnitude(TempControl, "Percent Full Initially", 0, magnitudeValueTypeEnum.inclusive, 100, magnitudeValueTypeEnum.inclusive, ErrorFlag)
+            CheckParameterMagnitude(TempControl, "Percent Full Initially", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFlag)
             TXT_PartiallyFull = TempControl
 
         End If
@@ -163,14 +163,14 @@ Partial Friend Class Pipe_Form
 
             TempControl = TXT_ScalingFactor
             ' The lower end is inclusive and the upper end exclusive, so 0 passes and 100 fails.
-            CheckParameterMagnitude(TempControl, "Scaling Factor", 0, magnitudeValueTypeEnum.inclusive, 100, magnitudeValueTypeEnum.exclusive, ErrorFlag)
+            CheckParameterMagnitude(TempControl, "Scaling Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, magnitudeValueTypeEnum.magnitudeLessThan, ErrorFlag)
             TXT_ScalingFactor = TempControl
 
         End If
 
         'check the Parallel pipes box
         TempControl = TXT_ParallelPipes
-        CheckParameterMagnitude(TempControl, "Number of Parallel Pipes", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+        CheckParameterMagnitude(TempControl, "Number of Parallel Pipes", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
         TXT_ParallelPipes = TempControl
 
 #End Region
@@ -197,18 +197,18 @@ Partial Friend Class Pipe_Form
                 Case 0 'Cylindrical:   
                     'Diameter
                     TempControl = TXT_InnerDiameter
-                    CheckParameterMagnitude(TempControl, "Pipe Diameter", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                    CheckParameterMagnitude(TempControl, "Pipe Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                     TXT_InnerDiameter = TempControl
 
                 Case 1 'Coaxial
                     'Outer Pipe: ID
                     TempControl = TXT_NonCylinder1
-                    CheckParameterMagnitude(TempControl, "Outer Pipe ID", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                    CheckParameterMagnitude(TempControl, "Outer Pipe ID", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                     TXT_NonCylinder1 = TempControl
 
                     'Inner Pipe: OD
                     TempControl = TXT_NonCylinder2
-                    CheckParameterMagnitude(TempControl, "Inner Pipe OD", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                    CheckParameterMagnitude(TempControl, "Inner Pipe OD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                     TXT_NonCylinder2 = TempControl
 
                     'check that outer pipe ID is not less than inner pipe OD
@@ -222,18 +222,18 @@ Partial Friend Class Pipe_Form
                 Case 2 'No Circ
                     'flow area	
                     TempControl = TXT_NonCylinder1
-                    CheckParameterMagnitude(TempControl, "Flow Area", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                    CheckParameterMagnitude(TempControl, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                     TXT_NonCylinder1 = TempControl
 
                     'wetted perimeter
                     TempControl = TXT_NonCylinder2
-                    CheckParameterMagnitude(TempControl, "Wetted Perimeter", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                    CheckParameterMagnitude(TempControl, "Wetted Perimeter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                     TXT_NonCylinder2 = TempControl
 
                 Case 3 'Coiled
                     'coil diameter	
                     TempControl = TXT_NonCylinder1
-                    CheckParameterMagnitude(TempControl, "Coil Diameter", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                    CheckParameterMagnitude(TempControl, "Coil Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                     TXT_NonCylinder1 = TempControl
 
                     'tube diameter must be smaller than coil diameter
@@ -246,12 +246,12 @@ Partial Friend Class Pipe_Form
 
                     'Flow Width 
                     TempControl = TXT_NonCylinder1
-                    CheckParameterMagnitude(TempControl, "Duct Width", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                    CheckParameterMagnitude(TempControl, "Duct Width", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                     TXT_NonCylinder1 = TempControl
 
                     'Flow Height
                     TempControl = TXT_NonCylinder2
-                    CheckParameterMagnitude(TempControl, "Duct Height", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                    CheckParameterMagnitude(TempControl, "Duct Height", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                     TXT_NonCylinder2 = TempControl
 
             End Select
@@ -323,11 +323,11 @@ Partial Friend Class Pipe_Form
         If CMB_HeatTransferModel.RENVEVIAListSelectedValue() = 6 Then
             If OPT_TracingPowerTurns.Checked = True Then
                 TempControl = TXT_TracingFluxTurns
-                CheckParameterMagnitude(TempControl, "Turns", 0, magnitudeValueTypeEnum.inclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                CheckParameterMagnitude(TempControl, "Turns", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                 TXT_TracingFluxTurns = TempControl
 
                 TempControl = TXT_TracingPower
-                CheckParameterMagnitude(TempControl, "Power", 0, magnitudeValueTypeEnum.exclusive, 0, magnitudeValueTypeEnum.noLimit, ErrorFlag)
+                CheckParameterMagnitude(TempControl, "Power", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag)
                 TXT_TracingPower = TempControl
             End If
         End If

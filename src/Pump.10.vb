@@ -4,7 +4,7 @@ Option Explicit On
 Imports C1.C1Excel
 Imports C1.Win.C1FlexGrid
 Partial Friend Class Pump
-    Inherits rrTransientComponent
+    Inherits CodeBase.PumpCommon
 
     ''' <summary>
     ''' Appends the grid cells for one pump parameter to ClipSB, each with a leading tab. Most

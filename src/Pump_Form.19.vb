@@ -93,7 +93,7 @@ Partial Class Pump_Form
             'draw active quadrant
             Dim redTransparency = _4qRedBoxHilite 'transparency of red box to convey text highlight
             Dim redPen As New Pen(New SolidBrush(Color.FromArgb(redTransparency, Color.Red)), 1)
-            redPen.DashStyle = DashStyle.Dash
+            redPen.DashStyle = Drawing2D.DashStyle.Dash
 
 
             ' A zero-size rectangle stays here if no branch below matches, so no highlight box is

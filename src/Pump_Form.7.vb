@@ -166,39 +166,39 @@ Partial Friend Class Pump_Form
         Junction_Mod.CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ErrorFound, True, "")
 
         ' Efficiency is a percentage, so the entry is bounded between 0 and 100.
-        CheckParameterMagnitude(TXT_NominalEfficiency, "Nominal Efficiency", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 100, magnitudeValueTypeEnum.SinglePrecisionNonNegative, ErrorFound, False, True, "")
+        CheckParameterMagnitude(TXT_NominalEfficiency, "Nominal Efficiency", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 100, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFound, False, True, "")
 
         'Check for positive and non-zero values for parameters used later in pump eq.
 
         If OPT_Type_CompressorMap.Checked Then
-            CheckParameterMagnitude(TXT_RatedPumpSpeedRPM, "Rated Pump Speed", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 0, magnitudeValueTypeEnum.NoLimit, ErrorFound, False, True, "")
+            CheckParameterMagnitude(TXT_RatedPumpSpeedRPM, "Rated Pump Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False, True, "")
         End If
         If OPT_Type_FixedCompressionRatio.Checked Then
             ' A ratio is outlet over inlet pressure, so its lower bound is 1 rather than 0.
-            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Compression Ratio", 1, magnitudeValueTypeEnum.SinglePrecisionNonNegative, 0, magnitudeValueTypeEnum.NoLimit, ErrorFound, False, True, "")
+            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Compression Ratio", 1, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False, True, "")
         Else
-            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Compressor Flow/Pressure", 0, magnitudeValueTypeEnum.SinglePrecisionNonNegative, 0, magnitudeValueTypeEnum.NoLimit, ErrorFound, False, True, "")
+            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Compressor Flow/Pressure", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False, True, "")
         End If
         ' For a reciprocating compressor, the same box is checked a second time with a lower bound
         ' of 1.
         If OPT_ReciprocatingCompressor.Checked Then
-            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Pressure Ratio", 1, magnitudeValueTypeEnum.SinglePrecisionNonNegative, 0, magnitudeValueTypeEnum.NoLimit, ErrorFound, False, True, "")
+            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Pressure Ratio", 1, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False, True, "")
         End If
-        CheckParameterMagnitude(TXT_PolytropicConstant, "Polytropic Constant", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 0, magnitudeValueTypeEnum.NoLimit, ErrorFound, False, True, "")
+        CheckParameterMagnitude(TXT_PolytropicConstant, "Polytropic Constant", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False, True, "")
 
         ' The control setpoint is checked only for speed option 1. Control options 1 and 2 are
         ' checked as flows, and 4 and 6 as pressures. Any other option is not checked.
         If GetOption(FRM_Speed, -1) = 1 Then
             Select Case GetOption(FRM_Control, -1)
                 Case 1, 2
-                    CheckParameterMagnitude(TXT_ControlSetpoint, "Flow", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 0, magnitudeValueTypeEnum.NoLimit, ErrorFound, False, True, "")
+                    CheckParameterMagnitude(TXT_ControlSetpoint, "Flow", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False, True, "")
                 Case 4, 6
                     Junction_Mod.CheckSpecWinPressure(TXT_ControlSetpoint, CMB_ControlSetpointUnits, "Control Pressure", ErrorFound, True)
             End Select
         End If
-        CheckParameterMagnitude(TXT_Speed, "Speed", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 0, magnitudeValueTypeEnum.NoLimit, ErrorFound, False, True, "")
+        CheckParameterMagnitude(TXT_Speed, "Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False, True, "")
 
-        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 0, magnitudeValueTypeEnum.NoLimit, ErrorFound, False, True, "")
+        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False, True, "")
 
         'Check for non-sensical options
         Dim PumpDriveOpt As Integer
@@ -253,14 +253,14 @@ Partial Friend Class Pump_Form
             If .SelectedValue >= SlurryDerateMethodEnum.SlurryDerateMethodHI Then
                 Select Case .SelectedValue
                     Case SlurryDerateMethodEnum.SlurryDerateMethodHI
-                        CheckParameterMagnitude(TXT_DeratePercentFines, "Slurry Percent Fines", 0, magnitudeValueTypeEnum.SinglePrecisionNonNegative, 100, magnitudeValueTypeEnum.SinglePrecisionNonNegative, ErrorFound, False, True, "")
+                        CheckParameterMagnitude(TXT_DeratePercentFines, "Slurry Percent Fines", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFound, False, True, "")
                     Case SlurryDerateMethodEnum.SlurryDerateMethodUser
-                        CheckParameterMagnitude(TXT_UserHeadDerating, "User Head Derating", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 1, magnitudeValueTypeEnum.SinglePrecisionNonNegative, ErrorFound, False, True, "")
-                        CheckParameterMagnitude(TXT_UserFlowDerating, "User Flow Derating", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 1, magnitudeValueTypeEnum.SinglePrecisionNonNegative, ErrorFound, False, True, "")
-                        CheckParameterMagnitude(TXT_UserEffDerating, "User Efficiency Derating", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 1, magnitudeValueTypeEnum.SinglePrecisionNonNegative, ErrorFound, False, True, "")
+                        CheckParameterMagnitude(TXT_UserHeadDerating, "User Head Derating", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFound, False, True, "")
+                        CheckParameterMagnitude(TXT_UserFlowDerating, "User Flow Derating", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFound, False, True, "")
+                        CheckParameterMagnitude(TXT_UserEffDerating, "User Efficiency Derating", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFound, False, True, "")
                 End Select
                 If GetOption(FRM_EffDerating, -1) = 1 Then
-                    CheckParameterMagnitude(TXT_EffDerating, "User-Specified Efficiency Derating Factor", 0, magnitudeValueTypeEnum.SinglePrecisionPositive, 1, magnitudeValueTypeEnum.SinglePrecisionNonNegative, ErrorFound, False, True, "")
+                    CheckParameterMagnitude(TXT_EffDerating, "User-Specified Efficiency Derating Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrorFound, False, True, "")
                 End If
             ElseIf EnableJalbeliaFeatures Then
                 If OPT_HeadCorrection_WarmanDerating.Checked Then
@@ -397,7 +397,7 @@ Partial Friend Class Pump_Form
                 GridValue = CommonNumbers.CSingle(.EditText, False, False)
                 ' The column header serves as the name in the message. Every column accepts any
                 ' non-negative value, with no upper limit.
-                CheckParameterMagnitudeAsValue(GridValue, .get_TextMatrix(0, eventArgs.Col), 0, magnitudeValueTypeEnum.SinglePrecisionNonNegative, 0, magnitudeValueTypeEnum.NoLimit, True, "", ErrorFound)
+                CheckParameterMagnitudeAsValue(GridValue, .get_TextMatrix(0, eventArgs.Col), 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, True, "", ErrorFound)
                 If ErrorFound Then
                     eventArgs.Cancel = True
                     Exit Sub

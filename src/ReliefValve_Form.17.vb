@@ -310,13 +310,13 @@ Partial Class ReliefValve_Form
                 Select Case e.Col
                     Case 1
                         'this is Cv column
-                        CheckParameterMagnitude(TXT_CheckCvXt, "Cv", 0.0F, magnitudeValueTypeEnum.Inclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, NegativeEntry, False, True, "")
+                        CheckParameterMagnitude(TXT_CheckCvXt, "Cv", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, NegativeEntry, False, True, "")
                     Case 2
-                        CheckParameterMagnitude(TXT_CheckCvXt, "xT", 0.0F, magnitudeValueTypeEnum.Exclusive, 1.0F, magnitudeValueTypeEnum.Inclusive, NegativeEntry, False, True, "")
+                        CheckParameterMagnitude(TXT_CheckCvXt, "xT", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0F, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NegativeEntry, False, True, "")
                     Case 3
-                        CheckParameterMagnitude(TXT_CheckCvXt, "Open Percentage", 0.0F, magnitudeValueTypeEnum.Inclusive, 100.0F, magnitudeValueTypeEnum.Inclusive, NegativeEntry, False, True, "")
+                        CheckParameterMagnitude(TXT_CheckCvXt, "Open Percentage", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100.0F, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NegativeEntry, False, True, "")
                     Case 4
-                        CheckParameterMagnitude(TXT_CheckCvXt, "Flow Area", 0.0F, magnitudeValueTypeEnum.Inclusive, 0.0F, magnitudeValueTypeEnum.NoLimit, NegativeEntry, False, True, "")
+                        CheckParameterMagnitude(TXT_CheckCvXt, "Flow Area", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, NegativeEntry, False, True, "")
                 End Select
                 ' A True NegativeEntry after the range check cancels the edit and keeps the editor
                 ' open.

@@ -164,7 +164,7 @@ Partial Friend Class ReliefValve_Form
 
 #Region "Transient Grids"
 
-    Private Sub GRD_Transient_DrawCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs)
+    Private Sub GRD_Transient_DrawCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_TransientData_OpeningTransient.OwnerDrawCell, GRD_TransientData_ClosingTransient.OwnerDrawCell
         Dim val As String = sender.GetData(e.Row, e.Col)
         ' Empty cells pass. Only text that IsNumeric rejects gets the icon.
         If Not String.IsNullOrEmpty(val) AndAlso Not IsNumeric(val) Then
@@ -182,7 +182,7 @@ Partial Friend Class ReliefValve_Form
         End If
     End Sub
 
-    Private Sub GRD_CV_Xt_DrawCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs)
+    Private Sub GRD_CV_Xt_DrawCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_Cv_Xt.OwnerDrawCell
         ' Row 0 and column 0 are headers and get no icon.
         If e.Col < 1 OrElse e.Row < 1 Then Exit Sub 'Just the Data
         Dim ImageSize As New Size(16, 16) 'Use the system thumb size
@@ -290,7 +290,7 @@ Partial Friend Class ReliefValve_Form
     ''' <summary>
     ''' Shows at most one hint per cell entered: either the not-a-number hint or the range message.
     ''' </summary>
-    Private Sub GRD_CV_Xt_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub GRD_CV_Xt_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Cv_Xt.MouseEnterCell
         If e.Col < 1 OrElse e.Row < 1 Then Exit Sub 'Just the Data
         Dim val As String = sender.GetData(e.Row, e.Col)
         Dim strError As String = Nothing
@@ -320,7 +320,7 @@ Partial Friend Class ReliefValve_Form
     ''' <summary>
     ''' Only row 0 is skipped, because column 0 holds data in the transient grids.
     ''' </summary>
-    Private Sub GRD_Transient_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub GRD_Transient_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_OpeningTransient.MouseEnterCell, GRD_TransientData_ClosingTransient.MouseEnterCell
         Dim val As String
         If e.Row < 1 Then Exit Sub 'Just the Data
         val = sender.GetData(e.Row, e.Col)
@@ -384,7 +384,7 @@ Partial Friend Class ReliefValve_Form
 
 #Region "Rate Limits Grid"
 
-    Private Sub GRD_RateLimits_Draw(sender As C1FlexGridClassic, e As OwnerDrawCellEventArgs)
+    Private Sub GRD_RateLimits_Draw(sender As C1FlexGridClassic, e As OwnerDrawCellEventArgs) Handles GRD_RateLimits.OwnerDrawCell
         ' Rows 0 and 1 and column 0 never get an icon.
         If e.Row < 2 Or e.Col < 1 Then Exit Sub 'Just the data
         Dim val As String
@@ -438,7 +438,7 @@ Partial Friend Class ReliefValve_Form
     ''' Shows at most one hint per cell entered, using the same rules as GRD_RateLimits_Draw and
     ''' CheckGRD_RateLimits.
     ''' </summary>
-    Private Sub GRD_RateLimits_Enter(sender As C1FlexGridClassic, e As RowColEventArgs)
+    Private Sub GRD_RateLimits_Enter(sender As C1FlexGridClassic, e As RowColEventArgs) Handles GRD_RateLimits.MouseEnterCell
         If e.Row < 2 Or e.Col < 1 Then Exit Sub 'Just the data
         Dim val As String
         Dim Message As String

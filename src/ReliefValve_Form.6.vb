@@ -45,7 +45,7 @@ Partial Class ReliefValve_Form
 		End If
 
 		'Check the Restricted Area
-		CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 0.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+		CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 
 		Dim pressureValue As Single
 		Dim overpressureValue As Single
@@ -61,7 +61,7 @@ Partial Class ReliefValve_Form
 				If CHK_ConstantBackpressure.Checked Then
 					CheckSpecWinPressure(TXT_Pressure, CMB_PressureUnits, "Set pressure", NOK, OPT_PressureControlType_Pressure.Checked)
 				Else
-					CheckParameterMagnitude(TXT_Pressure, "Set pressure", 0.0, magnitudeValueTypeEnum.POS_OR_ZERO, 0.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+					CheckParameterMagnitude(TXT_Pressure, "Set pressure", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 				End If
 			End If
 		End If
@@ -102,7 +102,7 @@ Partial Class ReliefValve_Form
 					If CHK_ConstantBackpressure.Checked Then
 						CheckSpecWinPressure(TXT_BlowdownPressure, CMB_BlowdownPressureUnits, "Blowdown pressure", NOK, OPT_PressureControlType_Pressure.Checked)
 					Else
-						CheckParameterMagnitude(TXT_BlowdownPressure, "Blowdown pressure", 0.0, magnitudeValueTypeEnum.POS_OR_ZERO, 0.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+						CheckParameterMagnitude(TXT_BlowdownPressure, "Blowdown pressure", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 					End If
 				End If
 
@@ -217,23 +217,23 @@ Partial Class ReliefValve_Form
 		'Check loss options
 		If TXT_Loss.Enabled Then
 			If OPT_Loss_KConstant.Checked Then 'it better be a K
-				CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0, magnitudeValueTypeEnum.POS_OR_ZERO, 0.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 			ElseIf OPT_Loss_CvConstant.Checked Then 'It better be an Cv
 				' Cv and Kv share the same companion checks on xt, FL, FD and inner diameter.
-				CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_xt, "Valve xt", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.POS_OR_ZERO, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_FL, "FL", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.POS_OR_ZERO, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_FD, "FD", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.POS_OR_ZERO, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_xt, "Valve xt", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_FL, "FL", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_FD, "FD", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 			ElseIf OPT_Loss_KvConstant.Checked Then
-				CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_xt, "Valve xt", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.POS_OR_ZERO, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_FL, "FL", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.POS_OR_ZERO, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_FD, "FD", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.POS_OR_ZERO, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_xt, "Valve xt", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_FL, "FL", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_FD, "FD", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 			ElseIf OPT_Loss_CdAConstant.Checked Then
-				CheckParameterMagnitude(TXT_OrificeCd, "Discharge Coefficent", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 1.0, magnitudeValueTypeEnum.POS_OR_ZERO, NOK, False, True, "")
-				CheckParameterMagnitude(TXT_OrificeEffArea, "Orifice Effective Area", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 0.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_OrificeCd, "Discharge Coefficent", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NOK, False, True, "")
+				CheckParameterMagnitude(TXT_OrificeEffArea, "Orifice Effective Area", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 				If Not String.IsNullOrEmpty(TXT_OrificeEffArea.Text) Then
 					Dim orificearea As Single
 					' The entered area is converted to square feet before it is compared with the
@@ -274,13 +274,13 @@ Partial Class ReliefValve_Form
 		End If
 
 		'Check rating data
-		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 0.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 		CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", NOK, True)
 		CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, NOK, True, "")
 
 		'Check Base Area
 		If TXT_UserBaseArea.Enabled Then
-			CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, magnitudeValueTypeEnum.POS_NON_ZERO, 0.0, magnitudeValueTypeEnum.ANY_VALUE, NOK, False, True, "")
+			CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, NOK, False, True, "")
 		End If
 
 		' CheckRawData reports through this flag. A value of -1 means the raw data file could not

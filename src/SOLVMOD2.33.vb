@@ -122,7 +122,7 @@ Partial Module SOLVMOD2
 			' REF_TEMPERATURE_ERROR code.
 			If UserSpecRefData = True Then
 				SolverError = SolverErrorEnum.REF_TEMPERATURE_ERROR
-				ShowMessage(ErrorString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.NO_HELP, MessageBoxDefaultButton.Button1, Nothing)
+				ShowMessage(ErrorString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
 			End If
 			
 		End If

@@ -372,7 +372,7 @@ Partial Friend Class ScenarioManager
 
         If SelectedScenarioIndex = 1 And mvarScenario(ChildScenarioIndex).Name = "Base Scenario" Then
             Dim MsgResult As System.Windows.Forms.DialogResult
-            MsgResult = ShowMessage("A new scenario was inserted above the original Base Scenario. Would you like to change the name of the original Base Scenario?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.UNDEFINED, System.Windows.Forms.MessageBoxDefaultButton.Button2)
+            MsgResult = ShowMessage("A new scenario was inserted above the original Base Scenario. Would you like to change the name of the original Base Scenario?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button2)
             If MsgResult = Windows.Forms.DialogResult.Yes Then
                 Dim RenameScenForm As New General_Textbox_Form
                 With RenameScenForm

@@ -376,23 +376,23 @@ Partial Friend Class Screen_Form
 			End If
 		End If
 		
-		CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.InclusiveLimit, 0, magnitudeValueTypeEnum.NotLargerThanMaxValue, ErrFlag, False, True, "")
-		CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.NoLimit, 0, magnitudeValueTypeEnum.NotLargerThanMaxValue, ErrFlag, False, True, "")
+		CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
+		CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeNoMinimum, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 		
 		CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", ErrFlag, True)
 		CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ErrFlag, True, "")
 		
-		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.InclusiveLimit, 0, magnitudeValueTypeEnum.NotLargerThanMaxValue, ErrFlag, False, True, "")
+		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 		
 		If TXT_FlowArea.Enabled Then
-			CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.InclusiveLimit, 0, magnitudeValueTypeEnum.NotLargerThanMaxValue, ErrFlag, False, True, "")
+			CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 			' The leave handler runs only after the flow area passes its check, so derived values
 			' are refreshed from a valid number.
 			If Not ErrFlag Then TXT_FlowArea_Leave(TXT_FlowArea, New System.EventArgs())
 		End If
 		' R/D is limited to 0.5, inclusive.
-		If TXT_R_D.Enabled Then CheckParameterMagnitude(TXT_R_D, "R/D Ratio", 0, magnitudeValueTypeEnum.NoLimit, 0.5, magnitudeValueTypeEnum.InclusiveLimit, ErrFlag, False, True, "")
-		If TXT_UserBaseArea.Enabled Then CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.InclusiveLimit, 0, magnitudeValueTypeEnum.NotLargerThanMaxValue, ErrFlag, False, True, "")
+		If TXT_R_D.Enabled Then CheckParameterMagnitude(TXT_R_D, "R/D Ratio", 0, magnitudeValueTypeEnum.magnitudeNoMinimum, 0.5, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrFlag, False, True, "")
+		If TXT_UserBaseArea.Enabled Then CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 		
 		TempRawDataOverwrite = 0
 		If Not TempRawDataObj Is Nothing Then 

@@ -86,7 +86,7 @@ Partial Friend Class Screen_Form
                 ' option was already checked.
                 Call OPT_Loss_ConstantK_CheckedChanged(OPT_Loss_KConstant, New System.EventArgs())
                 'fix for bug 9115
-                If String.IsNullOrEmpty(Me.TXT_FlowArea.Text) = False Then CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0.0F, magnitudeValueTypeEnum.GreaterThan, 0.0F, magnitudeValueTypeEnum.GreaterThanEqualTo, TempLossTypeFirst, False, True, "")
+                If String.IsNullOrEmpty(Me.TXT_FlowArea.Text) = False Then CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0.0F, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0F, magnitudeValueTypeEnum.magnitudeNoMaximum, TempLossTypeFirst, False, True, "")
             End If
 
             With FormJctObj.JScreen.LossMultipliers

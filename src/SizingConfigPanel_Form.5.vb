@@ -113,55 +113,55 @@ Partial Class SizingConfigPanel_Form
 
     Private Sub LBL_DescriptionTextHTML_HyperlinkClick(sender As Object, e As DevExpress.Utils.HyperlinkClickEventArgs) Handles LBL_DescriptionTextHTML.HyperlinkClick
 
-        Dim HelpIdx As HelpSource.HelpEnum = HelpSource.HelpEnum.SizingOverview
+        Dim HelpIdx As HelpSource.HelpEnum = HelpSource.HelpEnum.ANS_Introduction
 
         ' These numbers match the href values built in FillDescriptionText. Any value not listed
         ' keeps the SizingOverview topic set above.
         Select Case e.Link
             Case 0
-                HelpIdx = HelpSource.HelpEnum.SizingOverview_Introduction
+                HelpIdx = HelpSource.HelpEnum.ANS_Introduction
             Case 1
-                HelpIdx = HelpSource.HelpEnum.SZ_Objective
+                HelpIdx = HelpSource.HelpEnum.Objective_Fundamentals
             Case 2
-                HelpIdx = HelpSource.HelpEnum.SZ_Objective_MinimizeCost
+                HelpIdx = HelpSource.HelpEnum.Cost_Overview
             Case 3
-                HelpIdx = HelpSource.HelpEnum.SZ_Objective_MinimizeInitAndRecurCost
+                HelpIdx = HelpSource.HelpEnum.Initial_and_Recurring_Costs
             Case 4
-                HelpIdx = HelpSource.HelpEnum.SZ_Objective_OverviewOfObjective
+                HelpIdx = HelpSource.HelpEnum.Sizing_Objective_Panel
             Case 5
-                HelpIdx = HelpSource.HelpEnum.SizingResults_ViewingResults
+                HelpIdx = HelpSource.HelpEnum.Automatically_Selected_Pipe_Size
             Case 6
-                HelpIdx = HelpSource.HelpEnum.SZ_SizeCostAssignments_SetBoundaryCondition
+                HelpIdx = HelpSource.HelpEnum.Cost_Report
             Case 7
-                HelpIdx = HelpSource.HelpEnum.SizingOverview_SizingCharacteristics
+                HelpIdx = HelpSource.HelpEnum.Common_Size_Group
             Case 8
-                HelpIdx = HelpSource.HelpEnum.SZ_SizeCostAssignments
+                HelpIdx = HelpSource.HelpEnum.Size_Cost_Assignments_Panel
             Case 9
-                HelpIdx = HelpSource.HelpEnum.SZ_CandidateSets
+                HelpIdx = HelpSource.HelpEnum.Candidate_Set_Fundamentals
             Case 10
-                HelpIdx = HelpSource.HelpEnum.SZ_CandidateSets_OverviewOfCandidateSetDefinition
+                HelpIdx = HelpSource.HelpEnum.Candidate_Set_Panel
             Case 11
-                HelpIdx = HelpSource.HelpEnum.SZ_DesignRequirements
+                HelpIdx = HelpSource.HelpEnum.Design_Requirement_Fundamentals
             Case 12
-                HelpIdx = HelpSource.HelpEnum.SZ_DesignRequirements_BoundariesVsDesignRequirements
+                HelpIdx = HelpSource.HelpEnum.Boundaries_vs_Design_Requirements
             Case 13
-                HelpIdx = HelpSource.HelpEnum.SZ_DesignRequirements_OverviewOfDesignRequirements
+                HelpIdx = HelpSource.HelpEnum.Design_Requirement_Panel
             Case 14
-                HelpIdx = HelpSource.HelpEnum.CostLibrary
+                HelpIdx = HelpSource.HelpEnum.Cost_Database_Overview
             Case 15
-                HelpIdx = HelpSource.HelpEnum.ENG_EngineeringLibraries
+                HelpIdx = HelpSource.HelpEnum.Engineering_Database
             Case 16
-                HelpIdx = HelpSource.HelpEnum.SZ_CostDBs
+                HelpIdx = HelpSource.HelpEnum.Assign_Cost_Databases_Panel
             Case 17
-                HelpIdx = HelpSource.HelpEnum.SizingType
+                HelpIdx = HelpSource.HelpEnum.Discrete_vs_Continuous_Fundamentals
             Case 18
-                HelpIdx = HelpSource.HelpEnum.SZ_SearchMethods
+                HelpIdx = HelpSource.HelpEnum.Search_Methods
             Case 19
-                HelpIdx = HelpSource.HelpEnum.SZ_Method
+                HelpIdx = HelpSource.HelpEnum.Sizing_Method_Panel
             Case 20
-                HelpIdx = HelpSource.HelpEnum.SZ_Brute_Exhaustive_Force_Search
+                HelpIdx = HelpSource.HelpEnum.Search_Methods
             Case 21
-                HelpIdx = HelpSource.HelpEnum.SZ_DependentDesignCases
+                HelpIdx = HelpSource.HelpEnum.Dependent_Design_Cases_Panel
         End Select
 
         ' Only the help topic differs per link; opening the help file is the same for every case.

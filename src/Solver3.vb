@@ -1718,7 +1718,7 @@ Module Solver3
                 ErrorString = "Pressure is above upper range of " & ToSTR(CPHighValue) & " " & CurrentUnit
         End Select
 
-        If Display Then ShowMessage(ErrorString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.helpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+        If Display Then ShowMessage(ErrorString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 
     End Sub
 

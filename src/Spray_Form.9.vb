@@ -248,10 +248,9 @@ Partial Friend Class Spray_Form
     End Sub
 
     ''' <summary>
-    ''' This method has no Handles clause. The sender is the grid itself, so one method can serve
-    ''' more than one constants grid.
+    ''' The sender is the grid itself, so one method can serve more than one constants grid.
     ''' </summary>
-    Private Sub GRD_Constants_EnterCell(ByVal sender As C1.Win.C1FlexGrid.C1FlexGrid, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub GRD_Constants_EnterCell(ByVal sender As C1.Win.C1FlexGrid.C1FlexGrid, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Constants.MouseEnterCell
 
         Dim CellValue As String = sender.GetData(e.Row, e.Col)
 
@@ -273,7 +272,7 @@ Partial Friend Class Spray_Form
 
     End Sub
 
-    Private Sub GRD_HeatRateConstants_Validate(ByVal sender As C1.Win.C1FlexGrid.C1FlexGrid, ByVal E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs)
+    Private Sub GRD_HeatRateConstants_Validate(ByVal sender As C1.Win.C1FlexGrid.C1FlexGrid, ByVal E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_Constants.OwnerDrawCell
 
         Dim cellValue As String = sender.GetData(E.Row, E.Col)
 

@@ -102,7 +102,7 @@ Partial Friend Class StartupControl_Form
         If CInteger(temp, val) > 0 Then
             FileToOpen = LastFile(Me.LLBL_File1.Tag)
         Else
-            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.helpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub 'don't try to open this, show it last
         End If
 
@@ -122,7 +122,7 @@ Partial Friend Class StartupControl_Form
         If CInteger(temp, val) > 0 Then
             FileToOpen = LastFile(Me.LLBL_File2.Tag)
         Else
-            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.helpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub 'don't try to open this, show it last
         End If
 
@@ -140,7 +140,7 @@ Partial Friend Class StartupControl_Form
         If CInteger(temp, val) > 0 Then
             FileToOpen = LastFile(Me.LLBL_File3.Tag)
         Else
-            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.helpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub 'don't try to open this, show it last
         End If
 
@@ -158,7 +158,7 @@ Partial Friend Class StartupControl_Form
         If CInteger(temp, val) > 0 Then
             FileToOpen = LastFile(Me.LLBL_File4.Tag)
         Else
-            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.helpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub 'don't try to open this, show it last
         End If
 
@@ -176,7 +176,7 @@ Partial Friend Class StartupControl_Form
         If CInteger(temp, val) > 0 Then
             FileToOpen = LastFile(Me.LLBL_File5.Tag)
         Else
-            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.helpNone, MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("That file no longer exists.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub 'don't try to open this, show it last
         End If
 

@@ -582,7 +582,7 @@ Partial Friend Class Tank_Form
             End If
 
             ' The design factor must be greater than 0. There is no upper limit.
-            CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.valueIsGreaterThan, 0, magnitudeValueTypeEnum.valueIsNone, ErrorsExist, False, True, "")
+            CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorsExist, False, True, "")
 
 
             ' A missing maximum pressure only produces a warning. ErrorsExist is not set, so the

@@ -156,7 +156,7 @@ Partial Friend Class Tank_Form
         End If
     End Sub
 
-    Private Sub GRD_Transient_DrawCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs)
+    Private Sub GRD_Transient_DrawCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_TransientData_FirstTransient.OwnerDrawCell, GRD_TransientData_SecondTransient.OwnerDrawCell
 
         Dim content As String = CStr(sender.GetData(e.Row, e.Col))
         ' In the first transient grid, unless the model is time-varying head, the leading rows are
@@ -185,7 +185,7 @@ Partial Friend Class Tank_Form
         End If
     End Sub
 
-    Private Sub GRD_Transient_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub GRD_Transient_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_FirstTransient.MouseEnterCell, GRD_TransientData_SecondTransient.MouseEnterCell
         Dim content As String = CStr(sender.GetData(e.Row, e.Col))
 
         If sender Is GRD_TransientData_FirstTransient AndAlso CMB_TransientModel.RENVEVIAListSelectedValue <> RENVEVIATransient.ModelEnum.Time_Varying_Head Then

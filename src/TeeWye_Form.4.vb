@@ -617,10 +617,10 @@ Partial Friend Class TeeWye_Form
 		CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, NotOK, True, "")
 
 		' The pipe angle is checked against bounds of 15 and 165.
-		CheckParameterMagnitude(TXT_Angle, "Pipe Angle", 15, GlobalDeclarations.magnitudeValueTypeEnum.Exact, 165, GlobalDeclarations.magnitudeValueTypeEnum.Exact, NotOK, False, True, "")
+		CheckParameterMagnitude(TXT_Angle, "Pipe Angle", 15, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 165, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, NotOK, False, True, "")
 
 		' The design factor must be greater than 0. No upper bound is applied.
-		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, GlobalDeclarations.magnitudeValueTypeEnum.Greater, 0, GlobalDeclarations.magnitudeValueTypeEnum.Ignore, NotOK, False, True, "")
+		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, NotOK, False, True, "")
 		'===========================================================
 		'   If no close button clicked then data OK and we
 		'	must transfer data

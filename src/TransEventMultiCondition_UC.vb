@@ -185,7 +185,7 @@ Friend Class TransEventMultiCondition_UC
     ''' Adds the level-0 node of an event, with its operator node, and returns the level-0 node.
     ''' </summary>
     Friend Function AddMultiConditionEvent(ByVal ev As TransientEventMultiCondition) As TreeListNode
-        Dim node As TreeListNode = tvw_Events.AppendNode(New Object() {ev.Name, ev.EventID}, Nothing)
+        Dim node As TreeListNode = tvw_Events.AppendNode(New Object() {ev.Name, ev.EventID}, CType(Nothing, TreeListNode))
         tvw_Events.AppendNode(New Object() {OperatorText(ev.Oper), ev.EventID}, node)
         Dim key As String = ev.Name.ToUpper & " "
         If Not EventList.ContainsKey(key) Then EventList.Add(key, ev.EventID)

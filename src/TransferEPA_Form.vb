@@ -235,4 +235,12 @@ Partial Friend Class TransferEPA_Form
         Me.Close()
     End Sub
 
+    Private Sub btn_Cancel_Click(sender As Object, e As EventArgs) Handles btn_Cancel.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btn_Help_Click(sender As Object, e As EventArgs) Handles btn_Help.Click
+        QuateBex(HelpEnum.EPA_Import).OpenHelpFile()
+    End Sub
+
 End Class

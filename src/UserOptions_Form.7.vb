@@ -659,7 +659,7 @@ ErrorExit:
         With WorkspacePref
             .PipeLineThickness = 3
             .VaryThickness = 0
-            .ClosedPipeStyle = DashStyle.Dot
+            .ClosedPipeStyle = Drawing2D.DashStyle.Dot
             .ArrowsOnPipes = 150
             .AutoAdjust = True
         End With

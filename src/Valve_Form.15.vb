@@ -131,25 +131,25 @@ Partial Friend Class Valve_Form
                     TXT_Check.Text = .EditText
                     Select Case eventArgs.Col
                         Case 1    '// Pipe diameter
-                            CheckParameterMagnitude(TXT_Check, "Diameter", 0, magnitudeValueTypeEnum.MagnValueGreaterThan, 0, magnitudeValueTypeEnum.MagnValueNotExist, CheckFlag)
+                            CheckParameterMagnitude(TXT_Check, "Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag)
                         Case 2, 4, 6, 8
-                            CheckParameterMagnitude(TXT_Check, "Multiplier", 0, magnitudeValueTypeEnum.MagnValueGreaterThan, 0, magnitudeValueTypeEnum.MagnValueNotExist, CheckFlag)
+                            CheckParameterMagnitude(TXT_Check, "Multiplier", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag)
                         Case 3
                             ' Column 3 is only range-checked under one of the three constant loss
                             ' options. Otherwise any number is accepted.
                             If OPT_Loss_CvConstant.Checked Or OPT_Loss_KvConstant.Checked Or OPT_Loss_KConstant.Checked Then
                                 ' The header text in row 0 is used as the parameter name in the
                                 ' message.
-                                CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0, magnitudeValueTypeEnum.MagnValueGreaterThan, 0, magnitudeValueTypeEnum.MagnValueNotExist, CheckFlag)
+                                CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag)
                             End If
                         Case 5
-                            CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 5), 0, magnitudeValueTypeEnum.MagnValueGreaterThanorEqualto, 0, magnitudeValueTypeEnum.MagnValueNotExist, CheckFlag)
+                            CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 5), 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag)
                         Case 7
                             ' Column 7 must lie between 0 and 1 inclusive. Column 9 has only the
                             ' lower bound.
-                            CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 7), 0, magnitudeValueTypeEnum.MagnValueGreaterThanorEqualto, 1, magnitudeValueTypeEnum.MagnValueLessThanorEqualto, CheckFlag)
+                            CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 7), 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, CheckFlag)
                         Case 9
-                            CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 9), 0, magnitudeValueTypeEnum.MagnValueGreaterThanorEqualto, 1, magnitudeValueTypeEnum.MagnValueNotExist, CheckFlag)
+                            CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 9), 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag)
                     End Select
                     If CheckFlag Then
                         eventArgs.Cancel = True

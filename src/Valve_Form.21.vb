@@ -196,7 +196,7 @@ Partial Friend Class Valve_Form
 
 #Region " Shared "
 
-    Private Sub GRD_Transient_DrawCell(sender As C1FlexGrid, e As OwnerDrawCellEventArgs)
+    Private Sub GRD_Transient_DrawCell(sender As C1FlexGrid, e As OwnerDrawCellEventArgs) Handles GRD_TransientData_FirstTransient.OwnerDrawCell, GRD_TransientData_SecondTransient.OwnerDrawCell
         ' The first row to validate is always read from the first-transient grid, whichever grid
         ' sent the event. Column 0 and earlier rows are skipped. The exception is row 1, column 3,
         ' which is still checked when the special condition is Closed.
@@ -231,7 +231,7 @@ Partial Friend Class Valve_Form
         End If
     End Sub
 
-    Private Sub GRD_Transient_EnterCell(sender As C1FlexGrid, e As RowColEventArgs)
+    Private Sub GRD_Transient_EnterCell(sender As C1FlexGrid, e As RowColEventArgs) Handles GRD_TransientData_FirstTransient.MouseEnterCell, GRD_TransientData_SecondTransient.MouseEnterCell
         ' Uses the same cell filter as GRD_Transient_DrawCell, so the tooltip appears exactly on
         ' the cells that can carry the icon.
         If e.Col < 1 OrElse e.Row < FirstRowToValidate(Me.GRD_TransientData_FirstTransient) Then

@@ -42,7 +42,7 @@ Partial Friend Class Valve_Form
         LoadTransientFirstRow(GRD_TransientData_FirstTransient)
 
         ' CdA must be strictly greater than 0, with no upper limit.
-        CommonControls.CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+        CommonControls.CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
         CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", ErrFlag, True)
         CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ErrFlag, True, "")
         ' Exit pressure is only checked while its box is enabled. Back temperature is checked
@@ -55,21 +55,21 @@ Partial Friend Class Valve_Form
 
         If OPT_Loss_KConstant.Checked = True Then
             If OPT_ValveSource_Darby3K.Checked = True Then
-                CommonControls.CheckParameterMagnitude(TXT_Loss, "K1", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
-                CommonControls.CheckParameterMagnitude(TXT_Loss, "Ki", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
-                CommonControls.CheckParameterMagnitude(TXT_Loss, "Kd", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_Loss, "K1", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_Loss, "Ki", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_Loss, "Kd", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 
             Else
-                CommonControls.CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 
             End If
         ElseIf OPT_Loss_EquivLength.Checked = True Then
-            CommonControls.CheckParameterMagnitude(TXT_Loss, "Equivalent Length", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_Loss, "Equivalent Length", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 
         ElseIf OPT_Loss_CvConstant.Checked = True Or OPT_Loss_KvConstant.Checked = True Then
             If OPT_ValveSource_Characteristic.Checked = True Then
                 ' Percent Open must fall in [0, 100], with both ends allowed.
-                CommonControls.CheckParameterMagnitude(TXT_PctOpen, "Percent Open", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, 100, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, ErrFlag, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_PctOpen, "Percent Open", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrFlag, False, True, "")
 
                 ' A negative result means the table has no 100% open point. The form switches to
                 ' the first tab so the user sees where to fix it.
@@ -84,9 +84,9 @@ Partial Friend Class Valve_Form
                     ' With the characteristic source, a Cv of 0 passes (inclusive lower bound),
                     ' but the user source below needs it strictly above 0. An upper type of
                     ' valueTypeNone means the 1 is not applied as an upper limit.
-                    CommonControls.CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, 1, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+                    CommonControls.CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
                 Else
-                    CommonControls.CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, 1, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+                    CommonControls.CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
                 End If
 
                 ' PctOpen dataset is now RawDataSet
@@ -98,18 +98,18 @@ Partial Friend Class Valve_Form
 
             Else
                 If OPT_Loss_CvConstant.Checked = True Then
-                    CommonControls.CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 1, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+                    CommonControls.CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
                 Else
-                    CommonControls.CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 1, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+                    CommonControls.CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
                 End If
 
                 ' xT must fall in (0, 1]: 0 itself fails and 1 passes.
-                CommonControls.CheckParameterMagnitude(TXT_xt, "Valve xT", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 1, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, ErrFlag, False, True, "")
+                CommonControls.CheckParameterMagnitude(TXT_xt, "Valve xT", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrFlag, False, True, "")
             End If
 
-            CommonControls.CheckParameterMagnitude(TXT_FL, "FL", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 1, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, ErrFlag, False, True, "")
-            CommonControls.CheckParameterMagnitude(TXT_FD, "FD", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 1, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeInclusive, ErrFlag, False, True, "")
-            CommonControls.CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 1, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_FL, "FL", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrFlag, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_FD, "FD", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrFlag, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 
 
             ' The percent-open grid check only runs when XTS is enabled or the application number
@@ -168,11 +168,11 @@ Partial Friend Class Valve_Form
 
         End If
         ' Design Factor must be strictly greater than 0.
-        CommonControls.CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+        CommonControls.CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 
         ' A disabled base area box is not validated.
         If TXT_UserBaseArea.Enabled = True Then
-            CommonControls.CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeExclusive, 0, GlobalDeclarations.magnitudeValueTypeEnum.valueTypeNone, ErrFlag, False, True, "")
+            CommonControls.CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 
         End If
 

@@ -233,23 +233,23 @@ Partial Friend Class Venturi_Form
 		' The allowed range depends on the loss model: K may be zero, but Cd must be positive. A
 		' resistance curve has no single value to check.
 		If OPT_Loss_KConstant.Checked = True Then
-			CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.GreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.NoValueCheck, ValueChanged, False, True, "")
+			CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ValueChanged, False, True, "")
 		ElseIf OPT_Loss_Cd.Checked = True Then 
-			CheckParameterMagnitude(TXT_Loss, "Discharge Coefficent", 0, magnitudeValueTypeEnum.GreaterThan, 1, magnitudeValueTypeEnum.NoValueCheck, ValueChanged, False, True, "")
+			CheckParameterMagnitude(TXT_Loss, "Discharge Coefficent", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, ValueChanged, False, True, "")
 		End If
-		CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoValueCheck, ValueChanged, False, True, "")
-		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoValueCheck, ValueChanged, False, True, "")
+		CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ValueChanged, False, True, "")
+		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ValueChanged, False, True, "")
 		
 		CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", ValueChanged, True)
 		CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ValueChanged, True, "")
 		
 		' Only enabled fields are checked, so disabled inputs left blank do not block closing.
 		If TXT_FlowArea.Enabled = True Then
-			CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoValueCheck, ValueChanged, False, True, "")
+			CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ValueChanged, False, True, "")
 		End If
 		
 		If TXT_UserBaseArea.Enabled = True Then
-			CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.GreaterThan, 0, magnitudeValueTypeEnum.NoValueCheck, ValueChanged, False, True, "")
+			CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ValueChanged, False, True, "")
 		End If
 		
 		TempRawDataOverwrite = 0

@@ -540,6 +540,54 @@ Partial Friend Class Workspace_Form
         e.Effect = DragDropEffects.Copy
     End Sub
 
+    Private Sub DiagramWS_DragOver(sender As Object, e As DragEventArgs) Handles DiagramWS.DragOver
+        ' A toolbox button dragged by IMG_Toolbox_MouseDown can be dropped on the workspace.
+        If e.Data.GetDataPresent(GetType(ToolStripButton)) Then e.Effect = DragDropEffects.Copy
+    End Sub
+
+    ''' <summary>
+    ''' The dragged toolbox button is named IMGTOOLBOX plus the junction type number; that junction
+    ''' is added where it is dropped, as a click in multiple-junction mode adds one. Shift splits a
+    ''' pipe under it and Ctrl morphs a junction under it.
+    ''' </summary>
+    Private Sub DiagramWS_DragDrop(sender As Object, e As DragEventArgs) Handles DiagramWS.DragDrop
+        If Not e.Data.GetDataPresent(GetType(ToolStripButton)) Then Exit Sub
+        Dim ToolboxButton As ToolStripButton = CType(e.Data.GetData(GetType(ToolStripButton)), ToolStripButton)
+        Dim UserCanceled As Boolean = False
+        Graphics.ClearOutputWindows(False, True, True, UserCanceled, True)
+        If UserCanceled Then Exit Sub
+
+        Dim DropPoint As PointF = DiagramWS.ConvertViewToDoc(DiagramWS.PointToClient(New Point(e.X, e.Y)))
+        Dim KeyDown As CtrlKeyDownEnum = CtrlKeyDownEnum.None
+        If (e.KeyState And 4) = 4 Then KeyDown = CtrlKeyDownEnum.Shift
+        If (e.KeyState And 8) = 8 Then KeyDown = KeyDown Or CtrlKeyDownEnum.Ctrl
+
+        DiagramWS.StartTransaction()
+        JunctionDragEnd(CInteger(ToUpperAFT(ToolboxButton.Name).Replace("IMGTOOLBOX", "")), DropPoint.X, DropPoint.Y, KeyDown)
+        DiagramWS.FinishTransaction("Insert Junction")
+    End Sub
+
+    Private Sub DiagramWS_MouseEnter(sender As Object, e As EventArgs) Handles DiagramWS.MouseEnter, DiagramWS.MouseHover
+        setcursor(False)
+    End Sub
+
+    ''' <summary>
+    ''' Started by a right press in vw_MouseDown: when the button is still held at the interval, the
+    ''' pipe or junction under the pointer shows its data, and vw_MouseUp then opens no menu.
+    ''' </summary>
+    Private Sub TimerRightMouseDown_Tick(sender As Object, e As EventArgs) Handles TimerRightMouseDown.Tick
+        TimerRightMouseDown.Stop()
+        Dim item As GoObject = DiagramWS.PickObject(True, True, DiagramWS.LastInput.DocPoint, False)
+        If item Is Nothing Then Exit Sub
+        If TypeOf item.Parent Is AFTView_Junction Then
+            ToolTipPropertiesShown = True
+            globalToolTipShow(CType(item.Parent, AFTView_Junction).AFTJunction, DiagramWS, PopUpConstants.popupSelectData, False)
+        ElseIf TypeOf item.Parent Is AFTView_Pipe Then
+            ToolTipPropertiesShown = True
+            globalToolTipShow(CType(item.Parent, AFTView_Pipe).AFTPipe, DiagramWS, PopUpConstants.popupSelectData, False)
+        End If
+    End Sub
+
 
 
     '======================'======================OBJECT SINGLE CLICKED================================
@@ -592,6 +640,32 @@ Partial Friend Class Workspace_Form
         Catch ex As Exception
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Also called with no sender for Enter on a single selection and for a double-clicked label,
+    ''' which stands for its pipe or junction.
+    ''' </summary>
+    Friend Sub vw_ObjectDoubleClicked(ByVal sender As Object, ByVal e As Northwoods.Go.GoObjectEventArgs) Handles DiagramWS.ObjectDoubleClicked
+        Dim obj As GoObject = e.GoObject
+        If TypeOf obj Is AFTDiagramLabel Then obj = CType(obj, AFTDiagramLabel).ParentObj
+        Do Until obj Is Nothing OrElse TypeOf obj Is AFTView_Junction OrElse TypeOf obj Is AFTView_Pipe OrElse TypeOf obj Is AFTView_Annotation
+            obj = obj.Parent
+        Loop
+
+        If TypeOf obj Is AFTView_Junction Then
+            WorkspaceJctIndex = CType(obj, AFTView_Junction).AFTJunction.JctIndex
+            IMG_Junction_DoubleClick(CType(obj, AFTView_Junction))
+        ElseIf TypeOf obj Is AFTView_Pipe Then
+            If WorkspaceMode = workspaceModeEnum.workspaceModeRenumberWizard Or PopupFlag Then Exit Sub
+            WorkspaceJctIndex = 0
+            WorkspacePipeIndex = CType(obj, AFTView_Pipe).AFTPipe.PipeIndex
+            OpenSpecWindow(0, 0, If(ViewerVersion, specwinUsageEnum.specwinUsageDataReview, specwinUsageEnum.specwinUsageNormal))
+            UndoFlag = editEnum.EditNone
+        ElseIf TypeOf obj Is AFTView_Annotation Then
+            GoCurrentAnnotation = CType(obj, AFTView_Annotation)
+            LoadAnnotationForm(GoCurrentAnnotation.AFTAnnotation, True)
+        End If
     End Sub
 
 

@@ -925,6 +925,8 @@ Namespace Northwoods.Go
                 Try
                     g.SetClip(clipRect, CombineMode.Intersect)
                     mGrid.Paint(g, Me)
+                Catch ex As Exception
+                    ' A grid that cannot draw leaves the background plain; the objects still draw.
                 Finally
                     g.Restore(st)
                 End Try
@@ -1037,6 +1039,7 @@ Namespace Northwoods.Go
                 If value Is mTool Then Return
                 Dim old As GoTool = mTool
                 mTool = value
+                mHoverCursor = Nothing
                 If old IsNot Nothing Then old.Stop()
                 value.Start()
             End Set
@@ -1152,9 +1155,15 @@ Namespace Northwoods.Go
                     If sel IsNot Nothing AndAlso sel.CanMove() Then cur = "move"
                 End If
             End If
+            ' The cursor changes only when what is under the mouse asks for another one, so a cursor
+            ' the host sets stays until then.
             Dim c As Cursor = CursorFromName(cur)
-            If mTool Is mDefaultTool AndAlso Cursor IsNot c Then Cursor = c
+            If mTool Is mDefaultTool AndAlso c IsNot mHoverCursor Then
+                mHoverCursor = c
+                Cursor = c
+            End If
         End Sub
+        Private mHoverCursor As Cursor
 
         Private mToolTip As ToolTip
 

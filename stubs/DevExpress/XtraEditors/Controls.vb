@@ -190,10 +190,28 @@ Namespace DevExpress.XtraEditors.Controls
             Me.Caption = caption
         End Sub
 
+        Public Sub New(fieldName As String, caption As String, width As Integer, formatType As FormatType, formatString As String,
+                       visible As Boolean, alignment As HorzAlignment, sortOrder As DevExpress.Data.ColumnSortOrder, allowSort As DefaultBoolean)
+            Me.FieldName = fieldName
+            Me.Caption = caption
+            Me.Width = width
+            Me.FormatType = formatType
+            Me.FormatString = formatString
+            Me.Visible = visible
+            Me.Alignment = alignment
+            Me.SortOrder = sortOrder
+            Me.AllowSort = allowSort
+        End Sub
+
         Public Property FieldName As String = ""
         Public Property Caption As String = ""
         Public Property Width As Integer = 20
         Public Property Visible As Boolean = True
+        Public Property FormatType As FormatType
+        Public Property FormatString As String = ""
+        Public Property Alignment As HorzAlignment = HorzAlignment.Default
+        Public Property SortOrder As DevExpress.Data.ColumnSortOrder
+        Public Property AllowSort As DefaultBoolean = DefaultBoolean.Default
     End Class
 
     Public Class LookUpColumnInfoCollection

@@ -108,8 +108,8 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemTextEdit)
             _properties = properties
             _properties.OwnerEdit = Me
-            _properties.Connect(Me)
-            AddHandler _properties.PropertiesChanged, AddressOf OnPropertiesChanged
+            _properties.Connect(Me, AddressOf OnPropertiesChanged)
+            
         End Sub
 
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
@@ -245,8 +245,19 @@ Namespace DevExpress.XtraEditors
 
         Friend Sub New(properties As RepositoryItemButtonEdit)
             MyBase.New(properties)
-            AddHandler properties.ButtonClick, Sub(s, e) RaiseEvent ButtonClick(Me, e)
-            AddHandler properties.ButtonPressed, Sub(s, e) RaiseEvent ButtonPressed(Me, e)
+            ' The item's events come from every editor that shares it: pass on only this editor's.
+            Dim onClick As ButtonPressedEventHandler = Sub(s, e)
+                                                           If s Is Me Then RaiseEvent ButtonClick(Me, e)
+                                                       End Sub
+            Dim onPressed As ButtonPressedEventHandler = Sub(s, e)
+                                                             If s Is Me Then RaiseEvent ButtonPressed(Me, e)
+                                                         End Sub
+            AddHandler properties.ButtonClick, onClick
+            AddHandler properties.ButtonPressed, onPressed
+            properties.OnDisconnect(Me, Sub()
+                                            RemoveHandler properties.ButtonClick, onClick
+                                            RemoveHandler properties.ButtonPressed, onPressed
+                                        End Sub)
             BuildButtons()
         End Sub
 
@@ -388,7 +399,11 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemPopupContainerEdit)
             MyBase.New(properties)
             If properties.Buttons.Count = 0 Then properties.Buttons.Add(New EditorButton(ButtonPredefines.Combo))
-            AddHandler properties.Closed, Sub(s, e) RaiseEvent Closed(Me, e)
+            Dim onClosed As ClosedEventHandler = Sub(s, e)
+                                                     If s Is Me Then RaiseEvent Closed(Me, e)
+                                                 End Sub
+            AddHandler properties.Closed, onClosed
+            properties.OnDisconnect(Me, Sub() RemoveHandler properties.Closed, onClosed)
         End Sub
 
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
@@ -483,8 +498,8 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemComboBox)
             _properties = properties
             _properties.OwnerEdit = Me
-            _properties.Connect(Me)
-            AddHandler _properties.PropertiesChanged, AddressOf OnPropertiesChanged
+            _properties.Connect(Me, AddressOf OnPropertiesChanged)
+            
             SyncItems()
         End Sub
 
@@ -641,9 +656,8 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemLookUpEdit)
             _properties = properties
             _properties.OwnerEdit = Me
-            _properties.Connect(Me)
+            _properties.Connect(Me, AddressOf OnPropertiesChanged)
             DropDownStyle = ComboBoxStyle.DropDownList
-            AddHandler _properties.PropertiesChanged, AddressOf OnPropertiesChanged
             OnPropertiesChanged(Me, EventArgs.Empty)
         End Sub
 
@@ -708,13 +722,20 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemColorEdit)
             _properties = properties
             _properties.OwnerEdit = Me
-            _properties.Connect(Me)
+            _properties.Connect(Me, AddressOf OnPropertiesChanged)
             DropDownStyle = ComboBoxStyle.DropDownList
             DrawMode = DrawMode.OwnerDrawFixed
             FillColors()
-            AddHandler _properties.PropertiesChanged, AddressOf OnPropertiesChanged
-            AddHandler _properties.Closed, Sub(s, e) RaiseEvent Closed(Me, e)
-            AddHandler _properties.CustomDisplayText, Sub(s, e) RaiseEvent CustomDisplayText(Me, e)
+            Dim onClosed As ClosedEventHandler = Sub(s, e)
+                                                     If s Is Me Then RaiseEvent Closed(Me, e)
+                                                 End Sub
+            Dim onDisplayText As CustomDisplayTextEventHandler = Sub(s, e) RaiseEvent CustomDisplayText(Me, e)
+            AddHandler _properties.Closed, onClosed
+            AddHandler _properties.CustomDisplayText, onDisplayText
+            _properties.OnDisconnect(Me, Sub()
+                                             RemoveHandler _properties.Closed, onClosed
+                                             RemoveHandler _properties.CustomDisplayText, onDisplayText
+                                         End Sub)
         End Sub
 
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
@@ -939,8 +960,8 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemCheckEdit)
             _properties = properties
             _properties.OwnerEdit = Me
-            _properties.Connect(Me)
-            AddHandler _properties.PropertiesChanged, AddressOf OnPropertiesChanged
+            _properties.Connect(Me, AddressOf OnPropertiesChanged)
+            
             OnPropertiesChanged(Me, EventArgs.Empty)
         End Sub
 
@@ -1157,8 +1178,8 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemTrackBar)
             _properties = properties
             _properties.OwnerEdit = Me
-            _properties.Connect(Me)
-            AddHandler _properties.PropertiesChanged, AddressOf OnPropertiesChanged
+            _properties.Connect(Me, AddressOf OnPropertiesChanged)
+            
             OnPropertiesChanged(Me, EventArgs.Empty)
         End Sub
 
@@ -1345,8 +1366,8 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemProgressBar)
             _properties = properties
             _properties.OwnerEdit = Me
-            _properties.Connect(Me)
-            AddHandler _properties.PropertiesChanged, AddressOf OnPropertiesChanged
+            _properties.Connect(Me, AddressOf OnPropertiesChanged)
+            
             OnPropertiesChanged(Me, EventArgs.Empty)
         End Sub
 
@@ -1406,8 +1427,7 @@ Namespace DevExpress.XtraEditors
         Friend Sub New(properties As RepositoryItemPictureEdit)
             _properties = properties
             _properties.OwnerEdit = Me
-            _properties.Connect(Me)
-            AddHandler _properties.PropertiesChanged, Sub(s, e) SizeMode = _properties.SizeMode
+            _properties.Connect(Me, Sub(s, e) SizeMode = _properties.SizeMode)
         End Sub
 
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>

@@ -75,9 +75,12 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    ''' <summary>A plain scrolling panel.</summary>
+    ''' <summary>
+    ''' A plain scrolling panel. It is built on the Windows Forms tab page (itself a panel) so
+    ''' that XtraTabPage can derive from it: code casts tab pages to XtraPanel.
+    ''' </summary>
     Public Class XtraPanel
-        Inherits Panel
+        Inherits TabPage
 
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property LookAndFeel As New UserLookAndFeel(Me)
@@ -292,7 +295,7 @@ Namespace DevExpress.XtraEditors
         Protected Overridable Sub OnCustomButtonClick(button As IBaseButton)
             Dim props As IButtonProperties = button.Properties
             If props.Style = ButtonStyle.CheckButton Then props.Checked = Not props.Checked
-            'PENDING-XTRABARS RaiseEvent CustomButtonClick(Me, New DevExpress.XtraBars.Docking2010.BaseButtonEventArgs(button))
+            RaiseEvent CustomButtonClick(Me, New DevExpress.XtraBars.Docking2010.BaseButtonEventArgs(button))
             BuildHeaderButtons()
         End Sub
 
@@ -329,7 +332,7 @@ Namespace DevExpress.XtraEditors
             TextRenderer.DrawText(g, Text, f, New Point(x, (captionHeight - textSize.Height) \ 2), If(Enabled, fore, SystemColors.GrayText))
         End Sub
 
-        'PENDING-XTRABARS Public Event CustomButtonClick As DevExpress.XtraBars.Docking2010.BaseButtonEventHandler
+        Public Event CustomButtonClick As DevExpress.XtraBars.Docking2010.BaseButtonEventHandler
     End Class
 
     ''' <summary>One side of a SplitContainerControl: a group with an optional caption.</summary>

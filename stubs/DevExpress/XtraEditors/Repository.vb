@@ -207,19 +207,74 @@ Namespace DevExpress.XtraEditors.Repository
             RaiseEvent Validating(sender, e)
         End Sub
 
-        ''' <summary>Wires a control's own events to this item's events.</summary>
-        Friend Sub Connect(editor As Control)
-            AddHandler editor.Click, AddressOf RaiseClick
-            AddHandler editor.DoubleClick, AddressOf RaiseDoubleClick
-            AddHandler editor.KeyDown, AddressOf RaiseKeyDown
-            AddHandler editor.KeyUp, AddressOf RaiseKeyUp
-            AddHandler editor.KeyPress, AddressOf RaiseKeyPress
-            AddHandler editor.Enter, AddressOf RaiseEnter
-            AddHandler editor.Leave, AddressOf RaiseLeave
-            AddHandler editor.MouseDown, AddressOf RaiseMouseDown
-            AddHandler editor.MouseUp, AddressOf RaiseMouseUp
-            AddHandler editor.MouseMove, AddressOf RaiseMouseMove
-            AddHandler editor.Validating, AddressOf RaiseValidating
+        Private ReadOnly _disconnects As New Dictionary(Of Control, List(Of Action))
+
+        ''' <summary>
+        ''' Wires an editor to this item: the item's setting changes reach onChanged, and the
+        ''' editor's own mouse, key and focus events are raised as the item's events. Disposing the
+        ''' editor undoes it all.
+        ''' </summary>
+        Friend Sub Connect(editor As Control, onChanged As EventHandler)
+            AddHandler PropertiesChanged, onChanged
+            Dim click As EventHandler = AddressOf RaiseClick
+            Dim doubleClick As EventHandler = AddressOf RaiseDoubleClick
+            Dim keyDown As KeyEventHandler = AddressOf RaiseKeyDown
+            Dim keyUp As KeyEventHandler = AddressOf RaiseKeyUp
+            Dim keyPress As KeyPressEventHandler = AddressOf RaiseKeyPress
+            Dim enter As EventHandler = AddressOf RaiseEnter
+            Dim leave As EventHandler = AddressOf RaiseLeave
+            Dim mouseDown As MouseEventHandler = AddressOf RaiseMouseDown
+            Dim mouseUp As MouseEventHandler = AddressOf RaiseMouseUp
+            Dim mouseMove As MouseEventHandler = AddressOf RaiseMouseMove
+            Dim validating As CancelEventHandler = AddressOf RaiseValidating
+            AddHandler editor.Click, click
+            AddHandler editor.DoubleClick, doubleClick
+            AddHandler editor.KeyDown, keyDown
+            AddHandler editor.KeyUp, keyUp
+            AddHandler editor.KeyPress, keyPress
+            AddHandler editor.Enter, enter
+            AddHandler editor.Leave, leave
+            AddHandler editor.MouseDown, mouseDown
+            AddHandler editor.MouseUp, mouseUp
+            AddHandler editor.MouseMove, mouseMove
+            AddHandler editor.Validating, validating
+            OnDisconnect(editor, Sub()
+                                     RemoveHandler PropertiesChanged, onChanged
+                                     RemoveHandler editor.Click, click
+                                     RemoveHandler editor.DoubleClick, doubleClick
+                                     RemoveHandler editor.KeyDown, keyDown
+                                     RemoveHandler editor.KeyUp, keyUp
+                                     RemoveHandler editor.KeyPress, keyPress
+                                     RemoveHandler editor.Enter, enter
+                                     RemoveHandler editor.Leave, leave
+                                     RemoveHandler editor.MouseDown, mouseDown
+                                     RemoveHandler editor.MouseUp, mouseUp
+                                     RemoveHandler editor.MouseMove, mouseMove
+                                     RemoveHandler editor.Validating, validating
+                                     If OwnerEdit Is editor Then OwnerEdit = Nothing
+                                 End Sub)
+            AddHandler editor.Disposed, AddressOf EditorDisposed
+        End Sub
+
+        ''' <summary>Keeps an action that undoes an editor's wiring when the editor is disposed.</summary>
+        Friend Sub OnDisconnect(editor As Control, undo As Action)
+            Dim list As List(Of Action) = Nothing
+            If Not _disconnects.TryGetValue(editor, list) Then
+                list = New List(Of Action)
+                _disconnects(editor) = list
+            End If
+            list.Add(undo)
+        End Sub
+
+        Private Sub EditorDisposed(sender As Object, e As EventArgs)
+            Dim editor As Control = DirectCast(sender, Control)
+            RemoveHandler editor.Disposed, AddressOf EditorDisposed
+            Dim list As List(Of Action) = Nothing
+            If Not _disconnects.TryGetValue(editor, list) Then Return
+            _disconnects.Remove(editor)
+            For Each undo As Action In list
+                undo()
+            Next
         End Sub
 
         ''' <summary>Takes an image by index from an ImageList, an ImageCollection or an image list.</summary>
@@ -415,6 +470,10 @@ Namespace DevExpress.XtraEditors.Repository
             Next
             Items.EndUpdate()
         End Sub
+
+        Public Overrides Function CreateEditor() As Control
+            Return New ImageComboBoxEdit(Me)
+        End Function
 
         Public Overrides Function GetDisplayText(editValue As Object) As String
             For Each o As Object In Items
@@ -854,7 +913,7 @@ Namespace DevExpress.XtraEditors.Repository
         Public Overrides Function CreateEditor() As Control
             Dim label As New HyperlinkLabelControl()
             AddHandler label.LinkClicked, Sub(s, e) RaiseOpenHyperlink(s, New OpenHyperlinkEventArgs(TryCast(e.Link.LinkData, String)))
-            Connect(label)
+            Connect(label, Sub(s, e) label.Invalidate())
             Return label
         End Function
     End Class

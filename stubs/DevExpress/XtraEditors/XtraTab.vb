@@ -162,7 +162,7 @@ Namespace DevExpress.XtraTab
     ''' <summary>A page of an XtraTabControl.</summary>
     <ToolboxItem(False)>
     Public Class XtraTabPage
-        Inherits TabPage
+        Inherits DevExpress.XtraEditors.XtraPanel
 
         Private _tabControl As XtraTabControl
         Private _pageVisible As Boolean = True
@@ -541,7 +541,9 @@ Namespace DevExpress.XtraTab
             If page Is _prevPage Then Return
             Dim prev As XtraTabPage = _prevPage
             _prevPage = page
-            If _initializing Then Return
+            ' While the designer code builds the control (before it has a parent) the page it
+            ' selects is its starting page, not a change.
+            If _initializing OrElse Parent Is Nothing Then Return
             RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs(prev, page))
         End Sub
 

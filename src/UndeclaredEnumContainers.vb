@@ -1,0 +1,646 @@
+''' <summary>
+''' Containers of enumerations that the program's code names as Container.Enum.Member but that were
+''' not declared anywhere. Each holds exactly the enumerations and members the code uses, numbered as
+''' in UndeclaredEnums.vb (junction types and unit families take their program numbers, others
+''' count from 0 in order of first use).
+''' </summary>
+
+''' <summary>Used in SolveMod.37.vb.</summary>
+Friend NotInheritable Class modCompileInputs
+    Private Sub New()
+    End Sub
+    Public Enum funcPipeObjIdxEnum
+        JCT_SPRAY
+        JCT_RELIEF_VALVE
+        JCT_TANK
+        JCT_PIPE_EXIT_1
+        JCT_ASSIGNED_PRESSURE
+        JCT_DEAD_END
+        JCT_ASSIGNED_FLOW
+        JCT_ASSIGNED_MASS_FLOW
+        JCT_JET_PUMP
+        JCT_TEE
+        JCT_WYE
+        JCT_BRANCH_FLOW_OR_LEAK
+        JCT_VALVE
+        JCT_GENERAL_COMPONENT
+        JCT_VOLUME_BALANCE
+        JCT_PUMP
+        JCT_CONTROL_VALVE
+        JCT_PIPE_EXIT_0
+        JCT_PIPE_EXIT_2
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.47.vb.</summary>
+Friend NotInheritable Class IOFlowModule
+    Private Sub New()
+    End Sub
+    Public Enum jctstatusEnum
+        jctstatusClosed
+    End Enum
+    Public Enum JctSolStatusEnum
+        jctstatusPressureKnownIn
+    End Enum
+    Public Enum Mod_StatEnum
+        discardedByConvergeAid
+        discardedNotHere
+        statusPipeTJunction
+        discardedBySteadyStateAid
+        discardedInTransient
+    End Enum
+    Public Enum ObjectTypeEnum
+        otJctPresKnown
+        otJctTerminator
+        otJctBranch
+        otJctNode
+        otJctValve
+        otJctRelief
+        otJctHoseReel
+        otJctCtrlValve
+        otJctSpray
+    End Enum
+    Public Enum ReliefValveTypeEnum
+        rvtypeThreePos
+        rvtypeAutoControl
+        rvtypeFCVControlOnOff
+    End Enum
+End Class
+
+''' <summary>Used in SizingSummary_Form.4.vb, SolveMod.23.vb.</summary>
+Friend NotInheritable Class Junction_Cls
+    Private Sub New()
+    End Sub
+    Public Enum jnctypeEnum
+        jnctypePump
+        jnctypeControlValve
+    End Enum
+    Public Enum JunctionTypeEnum
+        Flow = 100
+        Pressure = 101
+        Tank = 2
+        Valve = 8
+        Orifice_Plate_or_RestrictionOrifice = 102
+        ControlValve = 9
+        ReliefValve = 21
+        CheckValve = 10
+        Pump = 17
+        Spray = 16
+    End Enum
+    Public Enum SpecialConditionSolverEnum
+        ForcedConstantJctPressure
+        ForcedConstantJctFlow
+        ReliefConstantJctFlowNoCavity
+        ReliefConstantJctPressure
+    End Enum
+    Public Enum ModelStatusEnum
+        STATUSjctPressureForced
+        STATUSjctPressureDefined
+        STATUSjctPressureDefinedRVCV
+        STATUSjctPressureForcedRVCV
+        STATUSjctPressureUndefined
+    End Enum
+End Class
+
+''' <summary>Used in DBEdit_Material_Form.vb.</summary>
+Friend NotInheritable Class pipeEnumData
+    Private Sub New()
+    End Sub
+    Public Enum roughnessLawEnum
+        DarcyRoughness
+        ManningRoughness
+        kRoughnessModel
+        Hazen_Williams
+        DarcyResistance
+    End Enum
+    Public Enum geometryEnum
+        Cylinder
+        Coil
+        Annulus
+        Non_Circular
+        Rectangle
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.23.vb.</summary>
+Friend NotInheritable Class Valve_Data
+    Private Sub New()
+    End Sub
+    Public Enum ExitTypeEnum
+        ppType_Auto
+    End Enum
+    Public Enum ValveStateEnum
+        ppState_Closed
+        ppState_ForcedOpen
+        ppState_ForcedIgnore
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.24.vb.</summary>
+Friend NotInheritable Class CDI
+    Private Sub New()
+    End Sub
+    Public Enum eJctType
+        Relief = 100
+        Tank = 2
+        PressureKnown = 4
+        Pump = 17
+    End Enum
+    Public Enum eComponentType
+        Tank = 2
+        PressureKnown = 4
+        HeatExchanger = 15
+    End Enum
+    Public Enum eBalanceEnergy
+        No
+    End Enum
+End Class
+
+''' <summary>Used in CurveFit_Form.27.vb, OptionsParamPipeJct_UC.vb, Output_Form.7.vb and 1 more.</summary>
+Friend NotInheritable Class Enums
+    Private Sub New()
+    End Sub
+    Public Enum UnitsTypeEnum
+        TimeUnits
+    End Enum
+    Public Enum eComplexityLevel
+        Full
+    End Enum
+    Public Enum eSpecifiedUnspecified
+        Unspecified
+        Specified
+        UseMostRecent
+    End Enum
+    Public Enum eElevationDepth
+        Depth
+    End Enum
+    Public NotInheritable Class FlowProgram_Enum
+        Private Sub New()
+        End Sub
+        Public Enum MeshScreenSize_Enum
+            Tyler
+            US
+            Predefined_Tyler
+        End Enum
+    End Class
+    Public Enum VariableTypeEnum
+        vPipeFlowRate
+        vPipeSuctionPressure
+        vPipeDischargePressure
+    End Enum
+End Class
+
+''' <summary>Used in CheckValve.10.vb.</summary>
+Friend NotInheritable Class MFCustomData
+    Private Sub New()
+    End Sub
+    Public Enum mdParameterEnum
+        GeneralValveType_I
+        MaxValveOpen_R
+        CoefficientOfRestitution_R
+        InitialValveTheta_R
+        TorqueValveLossCoeffOpen_R
+        TorqueValveLossCoeffClose_R
+        TorqueWithNoReverseRotation_I
+        TorqueWithReverseRotation_I
+        SpringNullTheta_I
+        ReverseSpringTorque_I
+        ForwardSpringTorque_I
+        MaxSpringTorque_I
+        NumberSpringPoints_I
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.92.vb.</summary>
+Friend NotInheritable Class JunctionCommon_Mod
+    Private Sub New()
+    End Sub
+    Public Enum UnitOpTypeEnum
+        ReliefValve = 21
+        Valve = 8
+        CheckValve = 10
+        ControlValve = 9
+        PumpJct = 100
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.28.vb.</summary>
+Friend NotInheritable Class modSolverData
+    Private Sub New()
+    End Sub
+    Public Enum CurveFitTypeEnum
+        k_Factor
+        Q_Factor
+        K_Factor_Diameter
+        Re_Factor
+        W_Factor
+        U_Factor
+    End Enum
+    Public Enum ControlVlvEnum
+        ctrlvlvFlowQ
+    End Enum
+End Class
+
+''' <summary>Used in SOLVMOD2.19.vb.</summary>
+Friend NotInheritable Class ValveComponent
+    Private Sub New()
+    End Sub
+    Public Enum VALVELOSSTYPE
+        COEFFICIENTKV
+        COEFFICIENTCV
+        COEFFICIENTK
+    End Enum
+    Public Enum ReliefValveValveType
+        POP_TYPE
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.62.vb.</summary>
+Friend NotInheritable Class SolveInfoClass
+    Private Sub New()
+    End Sub
+    Public Enum FlowToleranceType
+        RelativeFlowOnly
+        AbsoluteFlowOnly
+        Either
+        Both
+    End Enum
+    Public Enum RelaxationTypeEnum
+        AutomaticRelaxation
+    End Enum
+End Class
+
+''' <summary>Used in SOLVMOD2.28.vb.</summary>
+Friend NotInheritable Class JunctionRule
+    Private Sub New()
+    End Sub
+    Public Enum JunctionType
+        jTypeCheckValve
+        jTypeValve
+        jTypeReliefValve
+        jTypeSpray
+        jTypeNodeFill
+    End Enum
+End Class
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Friend NotInheritable Class FlowAndTransientCommon
+    Private Sub New()
+    End Sub
+    Public NotInheritable Class DynamicCommon
+        Private Sub New()
+        End Sub
+        Public Enum AccelerationSource
+            Distance
+        End Enum
+    End Class
+    Public Enum UnitsParameter
+        DYNAMIC_TIME
+    End Enum
+End Class
+
+''' <summary>Used in Optimization_Mod.20.vb.</summary>
+Friend NotInheritable Class SysCADConsts
+    Private Sub New()
+    End Sub
+    Public Enum OptimizeFlagEnum
+        Optimizable
+        IsDesignVariable
+        NotOptimizable
+    End Enum
+    Public Enum OptimizeLevelEnum
+        UseCurrentSize
+    End Enum
+End Class
+
+''' <summary>Used in SOLVMOD2.28.vb.</summary>
+Friend NotInheritable Class ASME97SteamAndWater
+    Private Sub New()
+    End Sub
+    Public Enum SteamAndWaterPropertiesEnum
+        Density
+        Cp
+        Gamma
+        SonicVelocity
+        Viscosity
+        ThermalConductivity
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.62.vb.</summary>
+Friend NotInheritable Class ConstantsRevMod
+    Private Sub New()
+    End Sub
+    Public Enum pipelegnumEnum
+        pipelegupstream
+        pipelegdown
+    End Enum
+End Class
+
+''' <summary>Used in Scenario.6.vb.</summary>
+Friend NotInheritable Class Tank_Cls
+    Private Sub New()
+    End Sub
+    Public Enum TankTypeEnum
+        xtsSimpleTank
+    End Enum
+    Public Enum KnownParametersInitiallyEnum
+        xtspNotUsed
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.23.vb.</summary>
+Friend NotInheritable Class Pump_Data
+    Private Sub New()
+    End Sub
+    Public Enum PumpStateEnum
+        ppState_ForcedOpen
+        ppState_ForcedClosed
+    End Enum
+End Class
+
+''' <summary>Used in Pump_Form.11.vb.</summary>
+Friend NotInheritable Class PDImpeller
+    Private Sub New()
+    End Sub
+    Public Enum PDFlowrateTypes
+        iFixed
+        iSimplePeriodic
+    End Enum
+End Class
+
+''' <summary>Used in Optimization_Mod.20.vb.</summary>
+Friend NotInheritable Class Optimizer
+    Private Sub New()
+    End Sub
+    Public Enum SolverStatusEnum
+        Normal
+    End Enum
+End Class
+
+''' <summary>Used in DBCreate_Cost_Form.5.vb, ModelDiagnostics_Form.vb.</summary>
+Friend NotInheritable Class GeometryData
+    Private Sub New()
+    End Sub
+    Public Enum zRestraintEnum
+        restraintThinWalled1
+        restraintThinwalled2
+        restraintBuried
+    End Enum
+End Class
+
+''' <summary>Used in ReliefValve.2.vb.</summary>
+Friend NotInheritable Class Bties
+    Private Sub New()
+    End Sub
+    Public Enum reliefvalveTypeEnum
+        relief_Internal
+        relief_ExitValve
+        relief_InLineExitValve
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.23.vb.</summary>
+Friend NotInheritable Class Spray_Objects
+    Private Sub New()
+    End Sub
+    Public NotInheritable Class Spray_SourceData
+        Private Sub New()
+        End Sub
+        Public Enum SprayFlowStateEnum
+            ppState_ForcedFlowOpen
+            ppState_ClosedNoFlow
+        End Enum
+    End Class
+End Class
+
+''' <summary>Used in SOLVMOD2.28.vb.</summary>
+Friend NotInheritable Class ReliefValveObj
+    Private Sub New()
+    End Sub
+    Public Enum ReliefValveEnum
+        ReliefValve_FullLift
+        ReliefValve_Simple
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.61.vb.</summary>
+Friend NotInheritable Class PipeVariables
+    Private Sub New()
+    End Sub
+    Public Enum variableTypeEnum
+        PipeOutputVarFlowRate
+    End Enum
+End Class
+
+''' <summary>Used in Pump_Form.14.vb.</summary>
+Friend NotInheritable Class PUD
+    Private Sub New()
+    End Sub
+    Public Enum FlowTypeEnum
+        ftVolumetric
+        ftMass
+    End Enum
+End Class
+
+''' <summary>Used in RENVEVIAGraphFunctions.8.vb.</summary>
+Friend NotInheritable Class JunctionPump
+    Private Sub New()
+    End Sub
+    Public Enum PumpTypeEnum
+        AutoFill
+        ElectricPump
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.39.vb.</summary>
+Friend NotInheritable Class JunctionOps
+    Private Sub New()
+    End Sub
+    Public Enum ReliefValvePressureTypeEnum
+        rvprPositivePressure
+        rvprDifferential
+    End Enum
+End Class
+
+''' <summary>Used in Pipe.frm.vb, SolveMod.9.vb.</summary>
+Friend NotInheritable Class Database
+    Private Sub New()
+    End Sub
+    Public Enum dbCategEnum
+        cmPipe
+        cmPipeWorkmanshipCost
+    End Enum
+End Class
+
+''' <summary>Used in SolveMod.18.vb.</summary>
+Friend NotInheritable Class CompDispUnits
+    Private Sub New()
+    End Sub
+    Public Enum TP
+        FLOWTYPE
+        DIFFPRESTYPE
+    End Enum
+End Class
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Friend NotInheritable Class zNFPAAccessMode
+    Private Sub New()
+    End Sub
+    Public Enum NFPAAccessModeEnum
+        NFPAOff
+    End Enum
+End Class
+
+''' <summary>Used in GraphData_Form.15.vb.</summary>
+Friend NotInheritable Class structJunction
+    Private Sub New()
+    End Sub
+    Public Enum eObjectStateCondition
+        eJctActive
+    End Enum
+End Class
+
+''' <summary>Used in GraphData_Form.15.vb.</summary>
+Friend NotInheritable Class structControlValve
+    Private Sub New()
+    End Sub
+    Public Enum eControlValveType
+        Plant
+    End Enum
+End Class
+
+''' <summary>Used in Optimization_Mod.29.vb.</summary>
+Friend NotInheritable Class modEnum
+    Private Sub New()
+    End Sub
+    Public Enum nodetypeEnum
+        nodetypeLoad
+    End Enum
+End Class
+
+''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
+Friend NotInheritable Class UnitType_Cls
+    Private Sub New()
+    End Sub
+    Public Enum StatusValues
+        Active
+    End Enum
+End Class
+
+''' <summary>Used in SOLVMOD2.19.vb.</summary>
+Friend NotInheritable Class SystemControlClass
+    Private Sub New()
+    End Sub
+    Public Enum RelockValveStateEnum
+        CV_Locked
+    End Enum
+End Class
+
+''' <summary>Used in SOLVMOD2.28.vb.</summary>
+Friend NotInheritable Class SprayObject
+    Private Sub New()
+    End Sub
+    Public Enum SpraySprinklerTypeEnum
+        Sprayer
+    End Enum
+End Class
+
+''' <summary>Used in SOLVMOD2.36.vb.</summary>
+Friend NotInheritable Class JunctionVenturi
+    Private Sub New()
+    End Sub
+    Public Enum LossTypeEnum
+        rvStandard
+    End Enum
+End Class
+
+''' <summary>Used in SOLVMOD2.36.vb.</summary>
+Friend NotInheritable Class JunctionOrifice
+    Private Sub New()
+    End Sub
+    Public Enum LossTypeEnum
+        rvSquareEdged
+    End Enum
+End Class
+
+''' <summary>Used in SOLVMOD2.17.vb.</summary>
+Friend NotInheritable Class GeneralSolverDefinitions
+    Private Sub New()
+    End Sub
+    Public Enum LegTypeEnum
+        FlowLeg
+    End Enum
+End Class
+
+''' <summary>Used in AssignedPressure_Form.frm.vb.</summary>
+Friend NotInheritable Class EngUnits
+    Private Sub New()
+    End Sub
+    Public Enum UnitType
+        cTimeUnits
+    End Enum
+End Class
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Friend NotInheritable Class DesignAlertConstants
+    Private Sub New()
+    End Sub
+    Public Enum Components
+        Junction
+    End Enum
+End Class
+
+''' <summary>Used in JunctionCommon.13.vb.</summary>
+Friend NotInheritable Class DXApplication
+    Private Sub New()
+    End Sub
+    Public Enum UseMethod
+        USESYMBOLS
+    End Enum
+End Class
+
+''' <summary>Used in TeeWye_Form.4.vb.</summary>
+Friend NotInheritable Class CustomDataRecord
+    Private Sub New()
+    End Sub
+    Public Enum CustomDataObjectEnum
+        Junction
+    End Enum
+End Class
+
+''' <summary>Used in ComponentData.11.vb.</summary>
+Friend NotInheritable Class CompressibleFlow
+    Private Sub New()
+    End Sub
+    Public Enum AccuracyEnum
+        Detailed
+    End Enum
+End Class
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Friend NotInheritable Class Componentinfo
+    Private Sub New()
+    End Sub
+    Public Enum ComponentTypes
+        ControlValve
+    End Enum
+End Class
+
+''' <summary>Used in Pump_Form.11.vb.</summary>
+Friend NotInheritable Class CommonClass
+    Private Sub New()
+    End Sub
+    Public Enum DesignAlertStateEnum
+        iNewAlarmState
+    End Enum
+End Class
+
+''' <summary>Used in CheckValve.2.vb.</summary>
+Friend NotInheritable Class BaseJctDetails
+    Private Sub New()
+    End Sub
+    Public Enum itemtypeEN
+        NJEfpCheckvalve
+    End Enum
+End Class

@@ -1,0 +1,7462 @@
+''' <summary>
+''' Enumerations that the program's code uses by name but that were not declared anywhere. Each
+''' holds exactly the members the code uses. Where the members name junction types, they take the
+''' numbers of GlobalDeclarations.JunctionTypeEnum, because the code compares them with the stored
+''' junction type. Where they name unit families, they take the family's index in Units_Mod.UnitFamily
+''' (Length 0, Area 1, ... Sound Power Level 44). Otherwise members are numbered from 0 in the order
+''' they first appear in the code.
+''' </summary>
+
+''' <summary>Used in ExcelExportManager_Form.7.vb, ModelDiagnostics_Form.vb.</summary>
+Public Enum AppNumEnum
+    appNumNewBatchTank
+    Automatic_Sizing
+    Model_Definition
+    Steady_Solver
+    Transient_Solver
+End Enum
+
+''' <summary>Used in Pump.10.vb, SOLVMOD2.2.vb.</summary>
+Public Enum PumpParams
+    ppPumpType
+    ppPumpConfig
+    ppfluidtype
+    ppDesignFlowHead
+    ppSpeed
+    ppControlIfExceeded
+    ppViscosityCorrection
+    ppThermalPercentage
+    ppSealDrag
+    ppshaftsize
+    ppMaxImpellerDia
+    ppRefDensityType
+    ppOptimizeFlag
+    ppUnitCostsName
+    ppNumConstraints
+    ppFlowRate
+    ppEqnCurveFit
+    ppNPSHEqnCurveFit
+    ppEffEqnCurveFit
+    ppNPSHAffinityExponent
+    ppRunoutFlow
+    pppercentthermal
+    ppPumpRatedConditions
+    ppPumpFourQuadRatedCondition
+    ppNPSHRefElevation
+    ppNominalEfficiency
+    ppNominalNPSH
+    ppHammer
+    ppHammerOutputType
+    ppHammerOutputStation
+    ppHammerOutputTime
+    ppHammerImpulseStart
+    ppHammerImpulseFinish
+    ppHammerStartHead
+    ppHammerStartFlow
+    ppHammerAllowShutoffHead
+    ppHammerImpulseType
+    ppHammerSSMatching
+    ppHammerUseStartupPlanner
+    ppRegimeTypes
+    ppNumPumps
+    ppImpellerRatio
+    ppHasVariableSpeedControl
+    ppHasSpeedUpUnderRetardation
+    ppPercentDependentValues
+    ppTransientSpecialCondition
+    ppRepeatTransient
+    ppAbsoluteTime
+    ppEventParameter
+    ppShutdownEventParameter
+    ppIntegralCheckValve
+    ppStagnationStatic
+    ppControlValue
+    ppControlPressureStagnation
+    ppslurrypumpderatemethod
+    ppslurrypumpEfficiencyDerateMethod
+    ppPumpSubmerged
+    ppPumpStaticLift
+    ppDP
+    ppPumpSpeedUnits
+    ppPumpSpeedSource
+    ppInertia
+    ppRatedSpeed
+    ppFourQuadModel
+    ppFourQuadDataType
+    ppBackwardRotation
+    ppUserPumpCH
+    ppUserPumpCQ
+    ppUserPumpCE
+    ppUseSteadyState
+    ppRatedHeadRise
+    ppNPSHaRequired
+    ppRatedPressureRise
+    ppFourQuadNumPoints
+    ppPumpEffUserSpecValue
+    ppPumpOptimalNPSHaUserSpecValue
+    ppPumpOptimalEfficiencyUserSpecValue
+    ppPORSource
+    ppSuppressPORCheck
+    ppPORLower
+    ppPORUpper
+    ppAORSource
+    ppAORFlow
+    ppSuppressAORCheck
+    ppAORLowerFlowFullSpeed
+    ppAORLowerFlowMinSpeed
+    ppAORHigherFlowFullSpeed
+    ppAORHigherFlowMinSpeed
+    pppercentspeed
+    ppUsePresetSpeedOnly
+    ppSpeedPresetRatio
+    ppUseMinMaxSpeeds
+    ppMaxPumpSpeedRatio
+    ppMinPercentSpeed
+    ppPipingGroup
+    ppPumpCategory
+    ppJunctionNosForLineSizeCalcsUpstream
+    ppPDAccHeadFlag
+    ppPDAccHeadPumpType
+    ppPDAccHeadFluidType
+    ppPDAccHeadC
+    ppPDAccHeadK
+    ppPDAccHeadSpeedRPM
+    ppUseSteadyStateSoftware
+    ppTransientModel
+    ppTransientSpeedUnits
+    ppDPCalib
+    ppFQCalib
+    ppGenericCalib
+    ppHOPSCalib
+    ppHZVCalib
+    ppDeviationCalib
+    ppPD_FlowrateType
+    ppRefInletConditionsType
+    ppRefInletPressure
+    ppRefInletTemperature
+    ppPDMinNumberOfTimeStepsPerCrankAngleCycle
+    ppPDAutoMixCompressibleMedia
+    ppPDTreatNonLinearChokeFlowAsPipe
+    ppPDAutomaticSuctionHead
+    ppPDAutoInletAirChamber
+    ppPDAutoOutletAirChamber
+    ppPDize
+    ppPD_IsDischargeValveLimiting
+    ppPD_NonSimultaneousValveOperationEnabled
+    ppPDSuctionHead
+    ppPDCrankShaftInitialOffsetAngle
+    ppSuctionValve_IsOpeningScheduled
+    ppSuctionValve_OpeningAngle
+    ppSuctionValve_ClosingAngle
+    ppDischargeValve_IsOpeningScheduled
+    ppDischargeValve_OpeningAngle
+    ppDischargeValve_ClosingAngle
+    ppPD_CylindersAreDoubleActing
+    pump_FlowBoost
+    pump_AdditionalFlowBoostControl
+    pump_PqData
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eModelDataIDs
+    [Type]
+    CurrentConfig
+    ConfigName
+    DesignFlowHead
+    Speed
+    ControlIfExceeded
+    ViscosityCorrection
+    InterstageBleedHead
+    ThermalPercentage
+    SealDrag
+    ShaftSize
+    MaxMinImpellerDia
+    RefDensityType
+    OptimizeFlag
+    PumpListName
+    Constraints
+    FlowPressureType
+    CurveFitConsts
+    NPSHCurveFitConsts
+    EffCurveFitConsts
+    NPSHAffinityExponent
+    RunoutFlow
+    UseThermalPercentage
+    AddedEnergy
+    UserEffCurveFit
+    NPSHRefElevation
+    NominalEfficiency
+    NominalNPSH
+    FlowPressureList
+    UserNPSH
+    NPSHPressureDropList
+    NPSHFlowList
+    Eff
+    VapPMethod
+    VapPUserAborB
+    VapPUserC
+    NumPumps
+    ImpellerSize
+    UseTransient
+    FlowPressureActivationList
+    PctDependentValues
+    TransientSpecialCondition
+    RepeatTransient
+    AbsoluteTime
+    ActivationFlow
+    ShutoffFlow
+    CrackingPressure
+    ClosingPressure
+    PctSpeedProduced
+    QResetDelay
+    IntegralCheckValve
+    UserPropEditorPressureTypeName
+    ControlPressureStagnation
+    ControlIDText
+    ControlUserFunc
+    SlurryDerateType
+    SlurryEffDeratingType
+    SlurryEffDeratingOtherValue
+    SubmergedPump
+    UsePresetOperatingData
+    DesignEfficiency
+    DesignEfficiencyUserValue
+    DesignEfficiencyUserUnits
+    Inertia
+    RatedSpeed
+    TransientModel
+    FourQuadResolution
+    BackwardsRotationAllowed
+    WaterPumpEquationType
+    NPSHWaterEquationType
+    FourQuadPartLoadHead
+    FourQuadPartLoadFlow
+    FourQuadPartLoadPwr
+    UserPumpCH
+    UserPumpCQ
+    UserPumpCE
+    FourQuadRatedConditions
+    CalcNPSHA
+    NeedToCalcNPSHNui
+    QMinPOR
+    QMaxPOR
+    PORCurveFitUserSourceType
+    PORUserPORCorrectionLow
+    PORUserPORCorrectionHigh
+    AORFlowLowData
+    AORLowFlowLimitData
+    AORFlowHighData
+    AORUserSpeedCurveLow
+    AORUserSpeedCurveHigh
+    NPSHData
+    PumpXYCurvePor
+    MinPumpSpeed
+    PumpMM_Available
+    PipingGroup
+    PipingGroupOrientation
+    PumpCategory
+    UpstreamJctForTakeoffflow
+    PDAccHead
+    PD_FlowrateType
+    PD_UserDefinedFlowRate
+    PD_ExhaustProcessFluid
+    PD_ExhaustVaporPressure
+    PD_BypassReliefValveSetPressure
+    TransientModelNoYes
+    TransientTypeText
+    NetPositiveSuctionHead
+    NetPositiveSuctionHeadAtUserQPercent
+    FourQuadEndFullFlowOrHead
+    CalculatedUserPumpNPSHr
+    FlowrateText
+    Bore
+    Stroke
+    RodLength
+    Heads
+    PD_ClearanceVolumePercent
+    PD_CrankEndClearanceVolumePercent
+    RPM
+    PDDeliveredHead
+    PD_CylinderDesignMaxSpeed
+    PD_CylinderDesignMaxHead
+    PD_CylinderDesignMaxSpeedRatio
+    PD_BypassPipeSize
+    PD_BypassPipeSizeUnits
+    PD_BypassPipeLength
+    PD_BypassPipeLengthUnits
+    TransientPumpSystemProperties
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum Model_Data_ID
+    cmdMDTagIsInCurrentScenario
+    cmdMDTagIsCBADDEDINCurrentScenario
+    cmdMDName
+    cmdMDTagNumberType
+    cmdMDSpecialConditions
+    cmdMDPipeMaterial
+    cmdMDSize
+    cmdMDPipeMaterialType
+    cmdMDPipeLengthValue
+    cmdMDPipeGeometry
+    cmdMDPipeIDValue
+    cmdMDPipeDefinedStatus
+    cmdMDPipeRoughness
+    cmdMDPipeParallelPipes
+    cmdMDPipeLosses
+    cmdMDPipeFluidType
+    cmdMDPipeFluidPressureValue
+    cmdMDPipeFluidTemperatureValue
+    cmdMDPipeFluidDensityValue
+    cmdMDPipeFluidViscosityValue
+    cmdMDPipeFluidVaporPressureValue
+    cmdMDPipeFluidBulkModulusValue
+    cmdMDPipeVLEFlash
+    cmdMDPipeVLEMinPressure
+    cmdMDPipeVLETemp
+    cmdMDPipeHeatTransfer
+    cmdMDPipeTambValue
+    cmdMDPipeU
+    cmdMDPipeInitialFlow
+    cmdMDPipeDIDC
+    cmdMDPipeOptimizationStatus
+    cmdMDPipeOptimizationRange
+    cmdMDPipeConstraintCounts
+    cmdMDPipeCommonSizingGroup
+    cmdMDPipeCostReportSelection
+    cmdMDPipeCostMultMaterial
+    cmdMDPipeCostMultEquip
+    cmdMDPipeCostMultInst
+    cmdMDPipeCostMultMaint
+    cmdMDPipeCostMultOther
+    cmdMDPipeJunction
+    cmdMDShownOnWksp
+    cmdMDPipeShownInOutput
+    cmdMDPipelineSheetLayout
+    cmdMDPipeReportShown
+    cmdMDPipeQuick
+    cmdMDPipeCheck
+    cmdMDPipeInputSheet
+    cmdMDPipeAnimation
+    cmdMDPipeResultSheet
+    cmdMDPipeGraph
+    cmdMDPipeGraph2
+    cmdMDPipeGraph3
+    cmdMDPipeTechnical
+    cmdMDPipeDesignFactorHT
+    cmdMDPipeDesignAlert
+    cmdMDPipeDesignFactor
+    cmdMDPipeDesignFactorLosses
+    cmdMDPipeLengthNorm
+    cmdMDPipeWidthNorm
+    cmdMDPipeLengthSquare
+    cmdMDPipeWidthSquare
+    cmdMDPipeLengthHoriz
+    cmdMDPipeLengthHalf
+    cmdMDPipeLengthHeight
+    cmdMDPipeLengthVert
+    cmdMDPipeWidthQuarter
+    cmdMDPipeWidthHalf
+    cmdMDPipeWidthThreeQuarter
+    cmdMDPipeLengthQuarter
+    cmdMDPipeLengthThreeQuarter
+    cmdMDPipeLengthShell
+    cmdMDPipeDiaShell
+    cmdMDPipeLength
+    cmdMDPipeWidth
+    cmdMDPipeResistance
+    cmdMDPipeResistanceInt
+    cmdMDPipeResistanceWall
+    cmdMDPipeResistanceIns1
+    cmdMDPipeResistanceIns2
+    cmdMDPipeResistanceIns3
+    cmdMDPipeResistanceExt
+    cmdMDPipeOpenPipe
+    cmdMDPipeClosedInputSheet
+    cmdMDPipeClosedCheck
+    cmdMDPipeClosedQuick
+    cmdMDPipeClosedResultSheet
+    cmdMDPipeClosedAdvancedReport
+    cmdMDPipeExpandDeclines
+    cmdMDPipeBGYes
+    cmdMDPipeBGNo
+    cmdMDPipeNPSHa
+    cmdMDPipeWavespeedSource
+    VM_Wavespeed
+    VM_Connector
+    VM_AmbientFluid
+    VM_AmbientVelocity
+    VM_HeatingMethod
+    VM_HTCWithHeatTraceU
+    VM_PowerPerLength
+    VM_NumTurnsPerLen
+    VM_BuriedResistor
+    cmdMDPipeMStructBaseThicknessValue
+    cmdMDPipeMStructBaseModulusValue
+    cmdMDPipeMStructBasePoissonsValue
+    cmdMDPipeMStructRestraint
+    cmdMDPipeMStructRestraintValue
+    cmdMDPipeMStructRestraintCheck
+    cmdMDPipeMStructRestraintBuriedWC2
+    cmdMDPipeFillDrainHeader
+    cmdMDPipeFillDrainGasPressure
+    cmdMDPipeFillDrainGasTemperature
+    cmdMDPipeFillDrainVaporLiquidInterface
+    cmdMDPipeReferencePressure
+    cmdMDPipeZeroCostOptimize
+    cmdMDPipeIsJctConnector
+    cmdMDPipeServiceStart
+    cmdMDPipeServiceEnd
+    cmdMDPipeScalingFactor
+    cmdMDPipeScaleID
+End Enum
+
+''' <summary>Used in CurveFit_Form.28.vb.</summary>
+Public Enum ePropID
+    Temperature
+    SolidRatio
+    Density
+    Viscosity
+    SpecificHeat
+    ThermalConductivity
+    VaporPressure
+    BulkModulus
+    EnthalpyTable
+    DensityTable
+    Temperature_SolidRatio
+    RigidityModulus
+    YieldStress
+    PowerLawFluid
+    PowerLawK
+    PowerLawN
+    HerschelBulkley_Temperature
+    PowerLaw_Temperature
+End Enum
+
+''' <summary>Used in DesignRequirementMgr.vb.</summary>
+Public Enum ConstraintMaxMin
+    drMax
+    drMin
+End Enum
+
+''' <summary>Used in Directed_Graph.vb, SOLVMOD2.10.vb, SOLVMOD2.28.vb and 2 more.</summary>
+Public Enum PipeEndEnum
+    PipeEndK
+    PipeEndJ
+    UpstreamEnd
+    DownstreamEnd
+    pipeEndTmin
+    pipeEndTout
+    pipeEndPmin
+    pipeEndPout
+    FromNode
+    ToNode
+    PipeInput
+    PipeOutput
+End Enum
+
+''' <summary>Used in HeatExchanger.11.vb, Pump.21.vb.</summary>
+Public Enum ReturnCodeEnum
+    rcFalse
+    PropDefNotOK
+    PropDefOK
+End Enum
+
+''' <summary>Used in DesignRequirementMgr.vb.</summary>
+Public Enum UnitEnum
+    drICVCONST
+    drPCT
+    drIDELTAPRES
+    drIPRESSURE
+    drIPOWER
+    drIMFLOWRATE
+    drIPRESSUREGRADIENT
+    drITEMPERATURE
+    drIVELOCITY
+    drIFLOWRATE
+    drIEnthalpy
+End Enum
+
+''' <summary>Used in JunctionCommon.14.vb, SOLVMOD2.26.vb.</summary>
+Public Enum enumJunctionType
+    elemTeeWye = 7
+    elemThreeWayValve = 27
+    elemBranch = 1
+    elemNone = 100
+    elemAreaChange = 5
+    elemElbow = 6
+    elemValve = 8
+    elemCheckValve = 10
+    elemOrifice = 12
+    elemVenturi = 13
+    elemScreen = 14
+    elemHeatExch = 15
+    elemGenComp = 20
+    elemReliefValve = 21
+    elemControlValve = 9
+    elemDeadEnd = 11
+    elemFlowKnown = 3
+    elemPressureKnown = 4
+    elemPump = 17
+    elemSeparator = 26
+    elemSpray = 16
+    elemTank = 2
+    JctType_Tank = 101
+    JctType_FlowKnown = 102
+    JctType_PresKnown = 103
+    JctType_Branch = 104
+    JctType_Split_Counterflow = 105
+    JctType_ControlValve = 106
+    JctType_Valve_Crane = 107
+    JctType_Valve_Generic = 108
+    JctType_PRV = 109
+    JctType_PressureSafetyValve = 110
+End Enum
+
+''' <summary>Used in Optimization_Mod.8.vb.</summary>
+Public Enum OutputParamsEnum
+    param_COST_MATERIAL
+    param_COST_INSTALLATION
+    param_COST_MAINTENANCE
+    param_COST_OPERATION
+    param_COST_FLOW_VOLUME
+    param_COST_INNER_SURFACE_AREA
+    param_COST_PIPE_WEIGHT
+    param_COST_PIPE_WITH_FLUID_WEIGHT
+    param_COST_ITEM_TYPE
+    param_COST_ITEM_NAME
+    param_COST_NON_RECURRING
+    param_COST_RECURRING
+    param_COST_TOTAL_CAPITAL
+End Enum
+
+''' <summary>Used in Pipe_Cls.25.vb.</summary>
+Public Enum PopUpListConstants
+    popupNodeName
+    popupShowOnFS
+    popupSpecialCondition
+    popupZeroLengthConnector
+    popupMaterial
+    popupSize
+    popupMaterialType
+    popupLength
+    popupPipeGeometry
+    popupID
+    popupNonCylinderDimension1
+    popupNonCylinderDimension2
+    popupNumParallelPipes
+    popupRoughness
+    popupPipeColor
+    popupPipeThickness
+    popupLosses
+    popupPipeDesignFactor
+    popupPipeDesignFactorForLosses
+    popupPipeDesignFactorHeatTransfer
+    popupScalingFactor
+    popupHeatTransferModel
+    popupU
+    popupQ
+    popupTraceTypes
+    popupHeatTraceFlux
+    popupHeatTracePowerConvectionType
+    popupNTurnsFlux
+    popupHeatTransferResistance
+    popupInitialFlow
+    popupCostData
+    popupCandidateSet
+    popupCommonSizeGroup
+    popupNumConstraints
+    popupFreeFirstSize
+    popupCostDatabases
+    popupCostMultipliersLosses
+    popupCostMultipliersMaterial
+    popupCostMultipliersInstallation
+    popupCostMultipliersMaintenance
+    popupServiceDurationStart
+    popupServiceDurationEnd
+    popupDesignAlerts
+    popupNotes
+    popupStaticBoundComponent
+    popupClosed
+End Enum
+
+''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
+Public Enum FluidCurveType
+    functionLogTemplate
+    polynomialDataType
+    interpolatedDataType
+    functionMuType
+    angaretisDataType
+    andradeApproxDataType
+    vaporPressureFunctionType
+    davidsonHarrisonDataType
+    functionAwkTemplate
+    gsaDataType
+    muFunctionType
+    modifiedLogFunctionType
+End Enum
+
+''' <summary>Used in AS_ParametricStudyUC.4.vb, AnalysisSetup/PulsationData.vb, AssignedPressure_Form.3.vb and 28 more.</summary>
+Public Enum JunctionType
+    InlineValve
+    Tank
+    TEE_BRANCH
+    BOUNDARY
+    ASSIGNED_FLOW
+    rvOrifice
+    rvVenturi
+    rvValve
+    Vent
+    Elbow
+    Branch
+    InOutFitting
+    SourceSink
+    Venturi
+    Orifice
+    PumpFan
+    FanPump
+    CompressorStation
+    ValveJunction
+    CvWithDed
+    PrvWithDed
+    Valve
+    CheckValve
+    PRValve
+    TankPump
+    Sprayer
+    Jct3Way
+    CollapsedValve
+    PressureJct
+    ReliefValve
+    GasAccumulator
+    Vessel
+    SurgeTank
+    AirValve
+    AreaChange
+    ControlValve
+    FMGeneralComponent
+    FlowKnown
+    GeneralComponent
+    PressureKnown
+    Pump
+    Reservoir
+    Spray
+    Tee
+    Transition
+    CompResPipe
+    OpenEndPipe
+End Enum
+
+''' <summary>Used in Pipe_Cls.5.vb.</summary>
+Public Enum HTResistanceEnum
+    HTR_WALL
+    HTR_SOIL
+    HTR_EXTERN
+End Enum
+
+''' <summary>Used in Pipe_Cls.10.vb.</summary>
+Public Enum MDParameterNames
+    PipeName
+    Defined
+    ZeroLengthConnectorFlag
+    Length
+    HydraulicDiameter
+    Roughness
+    Losses
+    DesignFactor
+    DesignFactorForLosses
+    DesignFactorForHeatTransfer
+    ScaleFactor
+    ScaledHydraulicDiameter
+    NumParallel
+    InitFlow
+    ConnectedJunctions
+    Geometry
+    Material
+    Size
+    PipeType
+    HTModel
+    AmbientTemp
+    AmbientFluid
+    AmbientFluidVelocity
+    SpecifiedHeatFlux
+    HeatTraceType
+    HeatTraceFlux
+    HeatTracePowerPerLength
+    HeatTraceNumberTurns
+    InsulationData
+    BuriedData
+    OuterPipeID
+    InnerPipeOD
+    DuctWidth
+    DuctHeight
+    FlowArea
+    WettedPerimiter
+    CoilDiameter
+    SpecialCondition
+    NumDesignLimits
+    Visible
+    OnWorkspace
+    OnOutput
+    OnVisualReport
+    ShowEquivalentLengths
+    EquivalentLengthUnits
+    AutomatedSizingLevel
+    CommonSizeGroup
+    CandidateSet
+    DesignRequirementList
+    ZeroCostElementIntialize
+    CostLibrary
+    CostMult_Material
+    CostMult_Installation
+    CostMult_Maintenance
+    CostMult_Fittings
+    ServiceStartTime
+    ServiceEndTime
+End Enum
+
+''' <summary>Used in Junction_Mod.2.vb.</summary>
+Public Enum optEventTypeEnum
+    optEventTypeTimeAbs
+    optEventTypeTimeDiff
+    optEventTypePressStaticAtPipe
+    optEventTypePressStagAtPipe
+    optEventTypeMassFlowInPipe
+    optEventTypeVolFlowInPipe
+    optEventTypeVelocityInPipe
+    optEventTypeHGLAtPipe
+    optEventTypeEGLAtPipe
+    optEventTypeFanSpeed
+    optEventTypeCheckValveState
+    optEventTypeReliefValveState
+    optEventTypeControlValveState
+    optEventTypePressStaticAcrossJunction
+    optEventTypePressStagAcrossJunction
+    optEventTypeHGLAcrossJunction
+    optEventTypeEGLAcrossJunction
+    optEventTypePressStaticAcrossPipe
+    optEventTypePressStagAcrossPipe
+    optEventTypeHGLAcrossPipe
+    optEventTypeEGLAcrossPipe
+    optEventTypeSprayDischargeOutflow
+    optEventTypeTankPressure
+    optEventTypeTankGasMass
+    optEventTypeTankTemperature
+    optEventTypeValveOpenPercent
+    optEventTypeCv
+    optEventTypeKv
+    optEventTypeMultiCondition
+    optEventTypeSolidByType
+    optEventTypeGreekVariable
+End Enum
+
+''' <summary>Used in Pump.12.vb.</summary>
+Public Enum PumpParamNumber
+    FanCompType
+    PumpPDCompCategory
+    PumpPDCompBleed
+    PumpPDCompAccelType
+    PumpPDFlowRate
+    PumpPDFlowRateType
+    PumpPDCompType
+    PumpPDAmbientType
+    FanPumpCoolingAir
+    FanPumpCoolingAirSRho
+    FanPumpElecMotorEx
+    PumpAddedHeadCurveConstantA
+    PumpEffHeadPowerCurveConstantA
+    PumpAddedPressType
+    PumpPDTapperQ
+    PumpQNSpeedPump
+    PumpSpeedConstant
+    PumpSpeedControlledWhen
+    PumpHeatAdded
+    PumpViscosityCorrection
+    PumpPDProcess
+    PumpPDShaftSize
+    PumpPDImpD
+    FanPumpSealDrag
+    PumpNPSHRefElev
+    PumpNumberOfPumps
+    PumpPDImpDRatio
+    PumpSizingLevel
+    PumpProductName
+    PumpDesignReqs
+    PumpFirstTransExist
+    PumpSecondTransExist
+    PumpFirstEvent
+    PumpSecondEvent
+    PumpAbsTransEvent
+    PumpTransSpecConditions
+    PumpRepeatTrans
+    PumpDelayTrans
+    PumpNomEff
+    PumpNomNPSH
+    PumpVariableSpeedCheckValve
+    PumpSubPressureType
+    PumpBackwardsRotation
+    PumpTransientType
+    PumpRotatingInertiaVar
+    PumpRatedSpeedVar
+    PumpPerfCurveInSim
+    PumpFourQDatSource
+    PumpFourQDimRefPoint
+    PumpSSLMethODs
+    SSLUserCH
+    SSLUserCQ
+    SSLUserCE
+    SSLEfficiencyDerating
+    PumpDynamicViscosityMinimumSpeed
+    PumpDynamicViscosityCommonPipingGroupName
+    PumpDynamicViscosityRatedCapacity
+    PumpDynamicViscosityAllowableOpRange
+End Enum
+
+''' <summary>Used in Pipe_Cls.6.vb.</summary>
+Public Enum geGridComboActionOptionsEnum
+    gecReplaceOnly
+    gecAddExisting
+    gecRemoveExisting
+    gecReplaceAll
+    gecPickConvection
+    gecInactivate
+    gecUseHTAreaRatio
+    gecPickConductivity
+    gecPickThickness
+    gecReplaceUnitless
+End Enum
+
+''' <summary>Used in DesignRequirementMgr.vb.</summary>
+Public Enum ConstraintLocation
+    drPipeOutlet
+    drPipeInlet
+    drPipeOverall
+End Enum
+
+''' <summary>Used in Pipe_Cls.17.vb, Valve_Form.11.vb.</summary>
+Public Enum ParameterEnum
+    pTime
+    pDesignAlertID
+    parPStag
+    parPStatic
+    parWFADArrowMassFlowGPM
+    parWFADTemperatureSaturation
+    parWFADTemperatureStag
+    parWFADArrowVolumetricFlowGPM
+    parVelocity
+    parTSaturation
+    parTSuperheat
+    parHGL
+    parEGL
+    parPipeVmVsm
+End Enum
+
+''' <summary>Used in Junction_Mod.9.vb.</summary>
+Public Enum DependentPropertyEnums
+    cnvgdpStep_Head
+    cnvgdpPressureDiff
+    cnvgdpSuctionStep_Head
+    cnvgdpSuctionPressure
+    cnvgdpEfficiencyQ
+    cnvgdpRPM
+    cnvgdpQRatio
+    cnvgdpPossU
+    cnvgdpPossPR
+End Enum
+
+''' <summary>Used in ComponentData.2.vb.</summary>
+Public Enum JunType
+    GenComp = 20
+    AreaChange = 5
+    Branch = 1
+    CheckValve = 10
+    ControlValve = 9
+    DeadEnd = 11
+    Elbow = 6
+    FlowKnown = 3
+    HeatExch = 15
+    Orifice = 12
+    PressureKnown = 4
+    PumpFan = 17
+    ReliefValve = 21
+    Tank = 2
+    Screen = 14
+    Spray = 16
+    TeeWye = 7
+    ThreeWayValve = 27
+    Valve = 8
+    Venturi = 13
+    AirValve = 25
+    GasAccumulator = 22
+    LiquidAccumulator = 23
+    JetPump = 18
+    SurgeTank = 24
+    VolumeBalance = 19
+    Separator = 26
+    Weir = 28
+    Turbine = 29
+End Enum
+
+''' <summary>Used in Output_Mod.5.vb, SelectSpecial_Form.vb.</summary>
+Public Enum PipeOutputParamID
+    Volume
+    IncompVolume
+    CumulativeCondensate
+    SegLength
+    JmPluggedNoWall
+    JmPlugged
+    JmSettled
+    ReynoldsSP
+    ReynoldsS
+    ReynoldsM
+    LaminarReynoldsM
+    LaminarReynoldsS
+    LaminarReynoldsSP
+    TurbulentReynoldsM
+    TurbulentReynoldsS
+    TurbulentReynoldsSP
+    FrictionFactorS
+    FrictionFactorSP
+    FrictionFactorM
+    DiamRatioSP
+    DiamRatioS
+    DiamRatio
+    EffRoughnessSP
+    EffRoughnessS
+    EffRoughness
+    FrictionGradSinglePhase
+    FrictionGradSolid
+    FrictionGradMixture
+    FroudeS
+    FroudeSP
+    FroudeM
+    ShieldsStdP
+    ShieldsStdS
+    ShieldsStd
+    MoveabilityRatioP
+    MoveabilityRatio
+    MoveabilityRatioS
+    VrelativeS
+    VrelativeSP
+    VrelaitveM
+    RmsVelocityM
+    RmsVelocityS
+    RmsVelocitySP
+    VrmsVmRatio
+    VrmsVmRatioSP
+    VrmsVmRatioS
+    IwFlowRegime
+    IwNonConsFlowRegime
+    IwFlowRegimeSI_Non_Subscript_String
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum zJunctionType
+    typeAssignedPressure = 4
+    typeControlValve = 9
+    typeValve = 8
+    typeTeeWye = 7
+    typeAssignedFlow = 3
+    typeCheckValve = 10
+    typeReliefValve = 21
+    typeOrifice = 12
+    typeVenturi = 13
+    typeScreen = 14
+    typeHeatExchanger = 15
+    typeSpray = 16
+    typeGeneralComponent = 20
+    typePump = 17
+    typeVolumeBalance = 19
+    typeWeir = 28
+End Enum
+
+''' <summary>Used in SolveMod.11.vb.</summary>
+Public Enum FunctionalLocationEnum
+    GlobeLoss_K
+    ManufData_Kv
+End Enum
+
+''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+Public Enum geHT_Layer_Type
+    Fluid_Internal
+    Pipe_Wall
+    Insulation1
+    Insulation2
+    Insulation3
+    External_Surface
+End Enum
+
+''' <summary>Used in ChangeUnits_Form.vb, CheckValve.8.vb, CheckValveForceBalance_Form.3.vb and 5 more.</summary>
+Public Enum UnitFamilyEnum
+    LengthData = 0
+    PressureUnitType = 6
+    Force = 36
+    SpringConstant = 42
+    Torque = 33
+    Length = 0
+    Inertia = 32
+    unitFamilyMoney = 20
+    unitFamilyLength = 0
+    unitFamilyMass = 28
+    unitFamilyTime = 24
+    Temperature = 7
+    TemperatureDifference = 26
+    Pressure = 6
+    Acceleration = 41
+    ValveKV = 40
+    VolumeFlow = 4
+    LengthFamily = 0
+    MassDensityUserPopupFamily = 28
+    AreaSIPopupFamily = 1
+    LengthVelocityUserPopupFamily = 0
+    PressureDeltaSIPopupFamily = 11
+    k_SpecificHeatDisplayFamily = 100
+    k_HeatRateCurveUnitsFamily = 101
+    UnitFamilyPressure = 6
+End Enum
+
+''' <summary>Used in RightsManagement_Mod.vb.</summary>
+Public Enum FileTypeEnum
+    FileTypeDebug
+    FileTypeChempak
+End Enum
+
+''' <summary>Used in Pipe_Cls.6.vb.</summary>
+Public Enum htResVarUsageEnum
+    htResVarSource
+    htResVarDefined
+End Enum
+
+''' <summary>Used in DBCreate_Cost_Form.3.VB, Dialog_Mod.vb, JunctionCommon.4.vb and 2 more.</summary>
+Public Enum UnitsType
+    TIME = 24
+    unitsPressPSI = 100
+    unitsTimeSeconds = 24
+    unitsMassLbm = 28
+    unitsTempF = 7
+    unitsMassFlow = 5
+    unitsVolumeFlow = 4
+    unitsVelocity = 3
+    unitsLength = 0
+    unitsPctOpen = 101
+    unitsPressHead = 102
+    unitsVolume = 2
+End Enum
+
+''' <summary>Used in CurveFit_Form.28.vb, Pipe_Mod.vb.</summary>
+Public Enum UnitFamiliesEnum
+    unitfamVelocity_ftps = 3
+    unitfamMassRate_lbs = 5
+    unitfamVolRate_gpm = 4
+    unitfamUnitlessRatio = 100
+    unitfamFricFactor_ftperft = 101
+    unitfamDelP_psiaperft = 11
+    UnitFamilyTemperature = 7
+    UnitFamilySolidRatio = 102
+    UnitFamilyDensity = 8
+    UnitFamilyViscosity = 19
+    UnitFamilySpecificHeat = 16
+    UnitFamilyThermalConductivity = 15
+    UnitFamilyPressure = 6
+    UnitFamilyBulkModulus = 103
+    UnitFamilyEnthalpy = 21
+    Unitless = 104
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum roughnesscorrEnum
+    rough_Abs
+    rough_Rel
+    rough_Hyd
+    rough_Hwl
+    rough_Exp
+    rough_CrudeOilMIT
+    rough_Miller
+    rough_Frictionless
+    rough_Weymouth
+    rough_Panhandle
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum eventparamEnum
+    eventparamStartTime
+    eventparamTriggerFlow
+    eventparamEndTime
+    eventparamEndValue
+    eventparamStartValue
+    eventparamTriggerPressure
+    eventparamWaveDistance
+    eventparamWaveStart
+    eventparamWaveEnd
+    eventparamTriggerTime
+    eventparamTotalFlow
+    eventparamTotalPerFlow
+    eventparamTotalPerPressure
+    eventparamTotalPerTime
+    eventparamTotalPressure
+    eventparamTotalTime
+    eventparamTriggerQuantity
+    eventparamTriggerPreviousTime
+    eventparamTriggerPreviousQuantity
+    eventparamEndEventTime
+    eventparamRampStartTime
+    eventparamRampEndTime
+    eventparamRampStartValue
+    eventparamRampEndValue
+    eventparamTotalStartIndex
+    eventparamTotalStopIndex
+    eventparamTriggerPreviousActionIndex
+    eventparamCompareCondition
+    eventparamCompareWhen
+    eventparamCompareEnabled
+    eventparamTriggerBoolean
+    eventparamUseNow
+    eventparamCalculateStartPressure
+    eventparamCalculateStartFlowrate
+End Enum
+
+''' <summary>Used in OutputControl_Form.10.vb.</summary>
+Public Enum OutputTypeParamEnum
+    OTP_Pipe
+    OTP_Jct
+    OTP_SUM_COM
+    OTP_SUM_VAL
+    OTP_SUM_HEX
+    OTP_SUM_RES
+    OTP_Cost
+    OTP_PIPEHEATTRANS
+    OTP_TransPipe
+    OTP_TransJct
+    OTP_TRANSCOM
+    OTP_TRANSVALVE
+    OTP_TRANSHEX
+    OTP_TRANSRES
+    OTP_Slurry
+    OTP_TRANSSLURRY
+    OTP_OpitmizationSummary
+End Enum
+
+''' <summary>Used in SolveMod.11.vb.</summary>
+Public Enum PFDBasicCompVar
+    outValveSumDin_MassFlow
+    outValveSumDP
+    outValveSumDin_PressureIn
+    outValveSumPress_In
+    outJctPress_In
+    outJctPress_Out
+    outValveSumCV
+    outValveSumK
+    outValveSumOpenPct
+    outValveSumArea
+    outValveSumRefArea
+    outValveSumDia
+    outValveSumVolFlowCum
+    outValveSumMassFlowCum
+    outValveSumDP_Pipes
+    outValveSumFlowThruJct
+    outValveSumFPstar
+    outValveSumRev_Vel
+    outValveSumCVRaw
+    outValveSumKc
+    outValveSumKcRaw
+    outValveSumXt
+    outValveSumLcv
+    outValveSumY
+    outValveSumXChoked
+    outValveSumXt_DP
+    outValveSumXtG
+    outValveSumXtpSolv
+End Enum
+
+''' <summary>Used in Valve.5.vb.</summary>
+Public Enum JunctionMD
+    ValveExitTemperatureMode
+    ValveExitMode
+    ValveExitPressureMode
+    ValveExitTemperature
+    ValveCdATimesArea
+    ValveLossSource
+    ValveLossModel
+    ValveLossValue
+    ValveType
+    LossValue2
+    ValvexTValue
+    ValveReferenceDensity
+    ValveReducedPortConfiguration
+    ValveCharacteristicSource
+    ValveOpeningPctValue
+    ValveOpeningPctSeries
+    ValveBaseArea
+    ValveLoss
+    ValvePolyFitConstants
+    ValveFD
+    ValveFL
+    ValveDiameter
+    ValvePctOpenForTransientSequence0
+    ValvePctOpenForTransientSequence1
+    ValveIsTransientAbsoluteTime
+    ValveMaxTempMode
+    ValveRepeatTransient
+    ValveInitialEventTime
+    ValveEventData
+    ValveEventDataSecond
+    SizingLevel
+    AddLossConstraintsList
+    AddLossIDCostDatabase
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.15.vb.</summary>
+Public Enum EXPORT_TYPES
+    PIPE_OUTPUT
+    JUNCTION_OUTPUT
+    SLICING_INTO_SEGMENTS
+    PUMP_SUMMARY
+    VALVE_SUMMARY
+    HEAT_EXCHANGER_SUMMARY
+    TANK_SUMMARY
+    PIPING
+    PIPING_THERMAL
+    PIPING_STRIPCHART
+    SLURRY_PIPING
+    JUNCTION
+    OVERVIEW
+    GOAL_SEEK_SCENARIO_MANAGER
+    VARIABLE_SCENARIO_MANAGER
+    TRANSIENT_PIPING_SUMMARY
+    SLURRY_TRANSIENT_PIPING_SUMMARY
+    TRANSIENT_JUNCTION_SUMMARY
+    TRANSIENT_PUMP_SUMMARY
+    TRANSIENT_VALVE_SUMMARY
+    TRANSIENT_HEAT_EXCHANGER_SUMMARY
+    TRANSIENT_TANK_SUMMARY
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eUnitFamilyID
+    Fraction = 22
+    Energy = 100
+    InnerDiameter = 101
+    Density = 8
+    QLiq = 102
+    MassFlowGeneric = 5
+    Height = 103
+    PressureDifference = 11
+    Pressure = 6
+    Temperature = 7
+    MomentOfInertia = 32
+    Volume = 2
+End Enum
+
+''' <summary>Used in SOLVMOD2.33.vb.</summary>
+Public Enum eStnType
+    UPSTREAM
+    DOWNSTREAM
+End Enum
+
+''' <summary>Used in ReliefValve.7.vb.</summary>
+Public Enum ParametricDataParameters
+    JctTypeParam
+    OpeningTypeParam
+    ClosingTypeParam
+    ValveBackpressureTypeParam
+    VarLossProfileDataTypeParam
+    PopAbsolutePressureParam
+    ValveExitPressureParam
+    OverPressureParam
+    BlowdownParam
+    RemoteSensingOptionParam
+    ConstLossParam
+    LossModelParam
+    LossValueModelParam
+    CdASourceParam
+    CheckRateLimitParam
+    IJCTTypeDragCoeffParam
+    IJCTTypeValveLiquidRecoveryCoeffParam
+    IJCTInternalDiamParam
+    ReferenceDensityParam
+    IndependentVariableParam
+    CoeffOfLossParam
+    ValveBaseAreaParam
+    ValveSizingLevelParam
+    JunctionCostLibraryParam
+    CvVsXTDataGeneratedParam
+    TransOpenDataGeneratedParam
+    TransCloseDataGeneratedParam
+    TransDataAbsoluteParam
+    TransSpecialConditionParam
+    LiquidFillDrainGasVentParam
+    LiquidFillDrainGasCdAParam
+    LiquidFDGasTempParam
+End Enum
+
+''' <summary>Used in CurveFit_Form.5.vb.</summary>
+Public Enum UnitTypesEnum
+    CompressorEfficiency_RENVEVIA
+    VolFlowRate_RENVEVIA
+    MassFlowRate_RENVEVIA
+    Velocity_RENVEVIA
+    AbsoluteOrDeltaHead_RENVEVIA
+    Absolute_Pressure_RENVEVIA
+    Differential_Pressure_RENVEVIA
+    CorrectedPower_RENVEVIA
+    Temperature_RENVEVIA
+    VolumetricFlowRateFlowFactor_RENVEVIA
+    KvLossFactor_RENVEVIA
+    HeatTransferRate_RENVEVIA
+    OverallHeatTranferCoefficient_RENVEVIA
+    Density_RENVEVIA
+    Enthalpy_RENVEVIA
+    Absolute_or_Kinematic_Viscosity_RENVEVIA
+    SpecificHeat_RENVEVIA
+    ThermalConductivity_RENVEVIA
+    Stress_RENVEVIA
+    ShearRate_RENVEVIA
+    Acceleration_RENVEVIA
+End Enum
+
+''' <summary>Used in AnalysisSetup/ForcesData.vb.</summary>
+Public Enum DOTindex
+    GoalTolerance
+    GoalWeight
+    GoalObjTermination
+    DerCorrTermination
+    MaxIterations
+    MaxFuncCalls
+    MaxSubIterations
+    MaxSubIterDivisor
+    MaxAllowFeasSubIter
+    UnattnProgresTerm
+    BetaInitial
+    BetaDivisor
+    GoalWght
+    PrintLevel
+    MaxIterSeqConvg
+    ScaledDesignVariables
+    ScaledDerivatives
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
+Public Enum dbGRDModifyDurEndCols
+    colDurStart
+    colDurationEndCol
+    colDurStartRB
+    colDurEndRB
+End Enum
+
+''' <summary>Used in OptionsUnitItems_UC.vb, Pipe_Cls.25.vb.</summary>
+Public Enum eUnitFamily
+    Custom = 100
+    Length = 0
+    Diameter = 10
+    Temperature = 7
+    HeatFlux = 14
+    HeatRate = 25
+    PowerPerLen = 43
+    Time = 24
+End Enum
+
+''' <summary>Used in Fluid_Mod.vb.</summary>
+Public Enum FluidProperty
+    CPFluidDens
+    SolidDensity
+    CPFluidVisc
+    CPFluidSpecHeat
+    CPFluidThermCond
+    SaturationPressure
+    BulkModulus
+    RigidityCoef
+    YieldStress
+    CPFluidEnth
+    SlurryKConst
+    SlurryNConst
+End Enum
+
+''' <summary>Used in SolveMod.45.vb.</summary>
+Public Enum SolutionDataClass
+    FLOW_ABS_CHANGE
+    FLOW_REL_CHANGE
+    FLOW_ABS_OR_REL_CHANGE
+    FLOW_ABS_AND_REL_CHANGE
+    PRESS_ABS_CHANGE
+    PRESS_REL_CHANGE
+    PRESS_ABS_OR_REL_CHANGE
+    PRESS_ABS_AND_REL_CHANGE
+    TE_ABS_CHANGE
+    TE_REL_CHANGE
+    TE_ABS_OR_REL_CHANGE
+    TE_ABS_AND_REL_CHANGE
+    CONC_ABS_CHANGE
+    CONC_REL_CHANGE
+    CONC_ABS_OR_REL_CHANGE
+    CONC_ABS_AND_REL_CHANGE
+    RELAXATION_AUTOMATIC
+    METHOD_MACH_INCREMENT_MARCH
+    METHOD_LENGTH_INCREMENT_MARCH
+    METHOD_MACH_WITH_LENGTH_LIMIT
+    METHOD_LENGTH_WITH_MACH_LIMIT
+    METHOD_LUMPED_ADIABATIC
+    METHOD_LUMPED_ISOTHERMAL
+End Enum
+
+''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
+Public Enum CompTypeEnum
+    compJctMerge
+    compMeter
+    compPump
+    comptypeCOMPRESSOR
+    comptypeVALVE_BV
+    comptypeVALVE_GV
+    comptypeVALVE_NV
+    comptypeVALVE_CV
+    comptypeVALVE_PRV
+    comptypeHEATEX
+    comptypeRESERVOIR
+    CompTypeValve
+    CompTypeHeatExchanger
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum eGridHeatTransferRow
+    Insulation_1
+    Insulation_3
+    Header
+    Units
+    Wall
+    ExternalInsulation
+    Inner
+End Enum
+
+''' <summary>Used in Workspace_Layers_Module.2.vb, Workspace_Layers_Module.4.vb.</summary>
+Public Enum LayerObjectTypeEnum
+    LayerObjectTypeJunction
+    LayerObjectTypePipe
+    LayerObjectTypeAnnotation
+    Pipe
+    Junction
+    Annotation
+End Enum
+
+''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.11.vb, Insulation.vb and 4 more.</summary>
+Public Enum CurveFitTypeEnum
+    fitPolynomial
+    PointPairs
+    cfEquation
+    cfXY
+    iPolynomial5
+    RawData
+    TypeNoCurveFit
+    TypeXY
+    HighPolynomial12th
+    CurveFit_Table
+    CurveFitTypePolynomial
+    CurveFitTypeTable
+End Enum
+
+''' <summary>Used in CommonFiles.vb, Fluid_Mod.vb, MDI_Form.11.vb and 3 more.</summary>
+Public Enum PathEnum
+    Logs
+    PrimaryProjectPath
+    PathChempak
+    PathDebug
+    UserDataMainPath
+    NetworkAvailDBFilePath
+    UserDataAvailPath
+    DefaultInternalDBPath
+    INIPath
+    CustomToolbarPath
+    OldINIFilePath
+    OldUserDataPath
+    ADBExeConfigPath
+    FathomDirectory
+    COMMON_STARTUP
+    SOLUTION_PARAMETRIC
+End Enum
+
+''' <summary>Used in Pump.17.vb.</summary>
+Public Enum engineeringUnitEnum
+    de
+    da
+    dt
+    dd
+    dm
+    dk
+    dp
+    dl
+    di
+    dv
+    eff
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.13.vb, Tank.7.vb.</summary>
+Public Enum eUnitType
+    ePressureGauge = 6
+    eTemperature = 7
+    eVolume = 2
+    eExternalHeatRate = 100
+    eLinear = 101
+    eArea = 1
+    Time = 24
+    MassFlow = 5
+    VolumeFlow = 4
+    HeatRate = 25
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
+Public Enum dbGRDModifyMultRangeCols
+    colMultMin
+    colMultMax
+End Enum
+
+''' <summary>Used in EPANetFile.3.vb, Pump.6.vb, Solver3.vb.</summary>
+Public Enum PumpTypes
+    CurveTypeSetting
+    Centrifugal
+    PDPump
+    DefaultPump
+    FixedFlow
+    FixedFlowRate
+    FixedHead
+    FixedPressureRise
+    FixedPRRatio
+    typePump
+    typeCompressor
+End Enum
+
+''' <summary>Used in Pump.6.vb.</summary>
+Public Enum PumpControlTypes
+    ControlFlowVolume
+    ControlFlowMass
+    ControlDischargeEGL
+    ControlDischargePressureStagnation
+    ControlSuctionEGL
+    ControlSuctionPressureStagnation
+    ControlSpeed
+End Enum
+
+''' <summary>Used in SOLVMOD2.26.vb, SolveMod.86.vb.</summary>
+Public Enum JctEnd
+    JEND
+    IEND
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.3.vb.</summary>
+Public Enum ExportAssociationGridColumnEnum
+    ExportType
+    SourceDestinationType
+    ObjectLookup
+    ObjectParam
+    Units
+    Sheet
+    ShowDataFormulaExample
+    ApplyToExport
+    StartingCell
+    EndingCell
+    Header
+    HeaderUnits
+    AddComments
+End Enum
+
+''' <summary>Used in JunctionCommon.2.vb.</summary>
+Public Enum geEnumGridComboListJctSWO
+    geJctDoNotChange
+    geJctFillBlanks
+    geJctDeleteDuplicates
+    geJctDoNotAddDelete
+End Enum
+
+''' <summary>Used in Junction_Mod.9.vb.</summary>
+Public Enum IndependentPropertyEnums
+    cndpdInd_DischargeQ
+    cndpdInd_DischargeM
+    cndpdInd_DischargeV
+    cndpdInd_ReducedRadius
+End Enum
+
+''' <summary>Used in AS_SolutionMethodUC.5.vb, LibraryBrowser_UC.7.vb, SolveMod_InitialGuess.vb.</summary>
+Public Enum CompType
+    Heat_Exchanger
+    Tank
+    PLTmdm
+    Filter
+    Strainer
+    CmpndOr1WayVlv
+    VlvCntrl
+    Pump
+    Spray
+    Branch
+    FlowJct
+    Compressor
+End Enum
+
+''' <summary>Used in SolveMod.62.vb.</summary>
+Public Enum pipelegnumEnum
+    pipelegdown
+    pipelegupstream
+End Enum
+
+''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+Public Enum ReliefValveLossTypeConstants
+    CvConstant
+    KvConstant
+    EffectiveAreaConstant
+    KConstant
+    CaplugVariable
+    CvVariable
+    KvVariable
+    KVariable
+End Enum
+
+''' <summary>Used in ModelData_Mod.6.vb.</summary>
+Public Enum PipeEndType
+    Inlet
+    Outlet
+    NotAtEnd
+End Enum
+
+''' <summary>Used in Optimization_Mod.14.vb.</summary>
+Public Enum GA_Ctrl_Enum
+    GACtrlSeedOption
+    GACtrlCrossoverType
+    GACtrlIPrint
+    GACtrlIPop
+    GACtrlViolatedConstraintTol
+    GACtrlExploredPopulationFraction
+    GACtrlElitismFraction
+    GACtrlNicheRadius
+    GACtrlInitialSeed
+    GACtrlNumRuns
+    GACtrlPrintInterval
+    GACtrlMutationProbability
+    GACtrlTournamentSize
+    GACtrlNumBitsPerVariable
+    GACtrlNGEN
+    GACtrlMaxNFE
+    GACtrlConvToler
+End Enum
+
+''' <summary>Used in CostItem.vb.</summary>
+Public Enum optobjRefersToTypeEnum
+    optTargetObjCost
+    optTargetPipeMaterial
+    optTargetArc
+    optTargetCustomKBase
+End Enum
+
+''' <summary>Used in AssignedFlow.vb, RENVEVIAGraphFunctions.3.vb, SOLVMOD2.vb.</summary>
+Public Enum UnitsFamilyEnum
+    PRESSURE = 6
+    TEMPERATURE = 7
+    MASSFLOW = 5
+    flowNoMassFamily = 100
+    flowWithMassFamily = 101
+    temperatureFamily = 7
+    timeFamily = 24
+    Resistance = 18
+End Enum
+
+''' <summary>Used in ControlValve.vb, Pump.10.vb.</summary>
+Public Enum UnitsFamily
+    UnitsControlValveCvcBackPressure
+    UnitsControlValveCvcUpstream
+    UnitsControlValveOtherBackPressure
+    UnitsNone
+    ufPressure
+    ufAxialLength
+    ufTemperature
+End Enum
+
+''' <summary>Used in Output_Mod.5.vb.</summary>
+Public Enum PipeInternalParamID
+    SegmentLength
+    Jm
+    ReynoldsNoWall
+    ReynoldsLam
+    ReynoldsTurb
+    FrictionFactorNoWall
+    DiamRatio
+    EffRoughness
+    FrictionGrad
+    FroudeNumber
+    ShieldsStd
+    MoveabilityRatio
+    VRelative
+    RMSVelocity
+    VRMSOverMeanV
+    FlowRegime
+End Enum
+
+''' <summary>Used in CheckValve_Form.7.vb, Valve.10.vb.</summary>
+Public Enum LossTypes
+    optEquiv
+    optLossCv
+    optLoss
+    optCVCdA
+    CheckValveK
+    KvConstant
+    Constant
+    CheckValveCast
+    CheckValveCurve
+End Enum
+
+''' <summary>Used in Fluid_Mod.vb.</summary>
+Public Enum variablepropertyCode
+    varpropSolids
+    varpropTemperaturePowerLaw
+    varpropAllTemperature
+    varpropSolidBingham
+    varpropTemperatureBingham
+    varpropHerschelBulkley
+End Enum
+
+''' <summary>Used in Pipe_Cls.5.vb.</summary>
+Public Enum optDataSourceEnum
+    optDHTUSER
+    optDHTPIPELIB
+End Enum
+
+''' <summary>Used in DBManager_Form.6.vb.</summary>
+Public Enum dbcategoryPrefIndex
+    dbcategoryOutputPref
+    dbcategoryWorkspacePref
+    dbcategoryToolbarPref
+    dbcategoryPrintPref
+    dbcategoryParamPref
+    dbcategoryUnitPref
+    dbcategoryMapInfoPref
+    dbcategoryVRColors
+End Enum
+
+''' <summary>Used in Junction_Mod.11.vb.</summary>
+Public Enum UnitsDataIndices
+    VolumetricFlow = 4
+    MassFlow = 5
+    Velocity = 3
+    Length = 0
+    PressureDifferential = 11
+    Pressure = 6
+    TimeUnits = 24
+End Enum
+
+''' <summary>Used in PumpSuggestForm.5.vb.</summary>
+Public Enum MapParamEnum
+    Head
+    VolumeFlow
+    AxialLength
+    Pressure
+    MassFlow
+End Enum
+
+''' <summary>Used in ControlValve_Form.5.vb, Graphics.6.vb, SolveMod.67.vb.</summary>
+Public Enum JunctionEnum
+    jctPump
+    jctValve
+    jctPipeAccess
+    jctPilotCntlValve
+    jctCheckValve
+    jctVSDValve
+    jctPSV
+    jctHeatExchanger
+    jctTank
+    JctTypeRoe
+    JctTypeSpray
+    JctTypePump
+    JctTypeBackPressureValve
+    JctTypePressureBreaker
+    JctTypeReliefValve
+    jctControlValve
+End Enum
+
+''' <summary>Used in DBManager_Form.5.vb.</summary>
+Public Enum CommonGraphicsBitmaps
+    PipeSection
+    Database
+    RemoteDatabase
+    LibraryLink
+    Pressure
+    Price
+    LibraryLink2
+    SalaryFile
+    LibrarySalaryFile
+    RemoteSalaryFile
+End Enum
+
+''' <summary>Used in Junction_Mod.8.vb.</summary>
+Public Enum BaseAreaSelectEnum
+    baseAreaUpPipe
+    baseAreaDownPipeReduced
+    baseAreaUpPipeReduced
+    baseAreaDownPipe
+    baseAreaUserArea
+    baseAreaUserDiam
+End Enum
+
+''' <summary>Used in AreaChange.vb.</summary>
+Public Enum iTransitionOption
+    transContraction
+    transExpansion
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum eGridHeatTransferCol
+    Thickness
+    ConductivityHeatTransferCoef
+    QDot
+    Applies
+    DataSource
+    HTArea
+End Enum
+
+''' <summary>Used in ScenarioManager.6.vb.</summary>
+Public Enum appErrorCodes
+    appErrOpeningProjectFile
+    appSuccess
+End Enum
+
+''' <summary>Used in Spray.9.vb.</summary>
+Public Enum ScenarioActionTypes
+    Compare
+    Save
+End Enum
+
+''' <summary>Used in Pipe_Form.9.vb.</summary>
+Public Enum GeometryValues
+    CircularIndex
+    MultipleCirc
+    AnnularIndex
+    RectangularIndex
+    FixedRectangularIndex
+End Enum
+
+''' <summary>Used in JunctionMorph_Mod.vb, Pipe_Cls.17.vb, Pipe_Cls.2.vb and 1 more.</summary>
+Public Enum GeometryEnum
+    CylinderType
+    RectangularTankType
+    DuctType
+    OpenChannelFlowType
+    geometryCollection
+    geometryCylinder
+    geometrySpecifyAreaAndDepth
+    geometrySpecifyAreaFreeSurface
+    geometryWindTunnel
+    geoTunnelRect
+    AreaUnit
+End Enum
+
+''' <summary>Used in ModelData_Mod.6.vb.</summary>
+Public Enum GSCGoalOperator
+    eEqual
+    eGreaterThanOrEqual
+    eLessThanOrEqual
+End Enum
+
+''' <summary>Used in SolveMod.91.vb.</summary>
+Public Enum ptObj
+    ptSolnStat_NotYetCalculated
+    ptref_Up
+    ptref_Dn
+End Enum
+
+''' <summary>Used in Optimization_Mod.23.vb.</summary>
+Public Enum OptimizationCodeEnum
+    DOTContinuousGAHybrid
+    GAContinuous
+    GADiscrete
+    GADiscreteImproved
+    GADiscreteDotDiscrete
+End Enum
+
+''' <summary>Used in JunctionCommon.9.vb.</summary>
+Public Enum MDParamEnum
+    Name
+    ObjectDefinedFlag
+    Elevation
+    OutletElevation
+    DesignFactor
+    InitialPressure
+    InitialTemperature
+    ConnectedPipes
+    Source
+    Special
+    DesignAlerts
+    ShowNumber
+    ShowOnWorkspace
+    ShowInOutput
+End Enum
+
+''' <summary>Used in Pump_Form.21.vb.</summary>
+Public Enum EventOperators_Enum
+    Equal
+End Enum
+
+''' <summary>Used in Pipe_Form.2.vb.</summary>
+Public Enum EquivLengthColumnsEnum
+    equivLengthColumnLossType
+    equivLengthColumnQuantity
+    equivLengthColumnTableValue
+    equivLengthColumnAdjustedValue
+    equivLengthColumnTotalAdjustedValue
+End Enum
+
+''' <summary>Used in GeneralComponent.vb.</summary>
+Public Enum propertyStatusEnum
+    propertyNotDefined
+    propertyDefined
+End Enum
+
+''' <summary>Used in CheckValve.2.vb.</summary>
+Public Enum lossvaluetypeEnum
+    ReadValue
+    ReadTSOR
+    ReadKv
+    CurveFitK
+End Enum
+
+''' <summary>Used in Valve_Cls.vb.</summary>
+Public Enum gscElementEnum
+    gscElementLoss
+    gscElementRestrictedArea
+    gscElementPctOpen
+End Enum
+
+''' <summary>Used in SolveMod.48.vb.</summary>
+Public Enum eFlowOption
+    Mass
+    Volumetric
+    Velocity
+    PercentOfDesign
+End Enum
+
+''' <summary>Used in AFTAPIParameters.12.vb, CheckValve.vb, ControlValve.10.vb and 30 more.</summary>
+Public Enum ValveType
+    BackPressureRelief
+    ConstantSetpointRelief
+    Item2
+    Item1
+    Pressure
+    PRV
+    PSV
+    FCV
+    PDCV
+End Enum
+
+''' <summary>Used in CurveFit_Form.15.vb, Junction_Mod.10.vb, Pipe_Cls.15.vb and 1 more.</summary>
+Public Enum unitfamilies
+    pressure = 6
+    PressureIncoming = 6
+    PressureOutgoing = 6
+    temperature = 7
+    temperaturedifferential = 26
+    flow = 100
+    Length = 0
+    Distance = 101
+    Thickness = 102
+    Density = 8
+    Viscosity = 19
+    Flux = 103
+    HeatRate = 25
+    ConductivityFlux = 15
+    Velocity = 3
+    PowerPerLength = 43
+    ServiceTime = 104
+    eVolumetricFraction = 2
+    FAMILY_PRESSURECHANGE = 6
+End Enum
+
+''' <summary>Used in CurveFit_Form.23.vb.</summary>
+Public Enum independentvareumEnum
+    Temperature
+    Quality
+    NonEquilibriumQuality
+    Percent
+    Pressure
+    Enthalpy
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.4.vb.</summary>
+Public Enum eRoughnessType
+    Relative
+    Resistance
+    Lockhart_Martinelli
+    Chenoweth_Martin
+    DAndB_Colebrook
+    None
+    Thom
+    Reynolds
+    Trent
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.4.vb, Pipe_Cls.19.vb.</summary>
+Public Enum eParameterDataType
+    DiameterLarge
+    FlowMass
+    FlowVolume
+    HeatRateConstant
+    HeatRate
+    Conductivity
+    Thickness
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum eInsulationDataSource
+    From_Library
+    From_Custom_Library
+    User_Entered
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eFracTransientModel
+    eHSSLUS
+    eHSSISI
+    eFourEqnModel
+    eDistributedVCT
+End Enum
+
+''' <summary>Used in Dialog_Mod.6.vb.</summary>
+Public Enum UserFriendlyTypeEnum
+    Iter
+End Enum
+
+''' <summary>Used in DBManage_Material_Form.3.vb.</summary>
+Public Enum SourceTypeEnum
+    DBUser
+    DBLocal
+    DBUserReadFile
+    EGIS_OR_CUST
+    DBInternal
+    DBNetwork
+End Enum
+
+''' <summary>Used in Optimization_Mod.2.vb.</summary>
+Public Enum OutputParameterIndexEnum
+    pipeOutCostOperation
+    jctOutCostOperation
+    pipeOutFluidVolume
+    pipeOutPipeSurface
+    pipeOutPipeWeight
+    pipeOutFluidPipeWeight
+    pipeOutSizingMsg
+    jctOutSizingMsg
+End Enum
+
+''' <summary>Used in Output_Mod.3.vb.</summary>
+Public Enum OutputGroupEnum
+    Pressure
+    Flow
+    Temperature
+    Enthalpy
+    Density
+    Entropy
+    Transport
+    Fluid
+    Geometry
+    Thermal
+    Sizing
+    Other
+End Enum
+
+''' <summary>Used in Optimization_Mod.22.vb, Optimization_Mod.26.vb.</summary>
+Public Enum OptimizationLevelEnum
+    OptimizePipes
+    Fine
+    Continuous
+    CoarseLegacy
+End Enum
+
+''' <summary>Used in TransientOutputFile_Cls.vb.</summary>
+Public Enum ModJctType
+    diJOrifice
+    diJPump
+    diJRV_NRV
+    diJSprayNzl
+    diJTank
+    diJValve
+End Enum
+
+''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+Public Enum JctLossTypeEnum
+    Constant_Cv
+    Constant_Kv_ZeroLift
+    Constant_K
+    Constant_Cv_ZeroLift
+    TableLift_vs_Cv
+    Variable_Cv
+    Variable_Kv
+    Constant_CdA
+End Enum
+
+''' <summary>Used in SolveMod.78.vb.</summary>
+Public Enum HeatExchangerTypeEnum
+    HexRate
+    HexTSI
+    HexTSO
+    HexTSHDM
+    HexTSHDH
+    HexTSHL
+    HexTSCO2
+    HexToutSCO2
+    HexToutSHL
+    HexToutSHDM
+    HexAmbient
+    HexEnthMult
+End Enum
+
+''' <summary>Used in Pipe_Cls.25.vb, Pipe_Form.5.vb.</summary>
+Public Enum FrictionMethodEnum
+    froughDiameter
+    froughDimensionless
+    froughNone
+    froughHazen
+    froughFrictionFactor
+    froughManning
+    froughDarcyWeisbachChurchillEtAl
+    froughDarcyWeisbachColebrookWhite
+    froughDarcyWeisbachConevConstant
+    froughDarcyWeisbachVonKarma
+    Eqlen
+    ColebrookWhite
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
+Public Enum FluidDatabase
+    AFTStandard
+    Chempak
+    Engineering
+    NoneDefined
+    RefProp
+End Enum
+
+''' <summary>Used in CommonStrings.vb.</summary>
+Public Enum EnumAWKError
+    AWKERROR_CANNOT_OPEN_FILE
+    AWKERROR_LINE_TOO_LONG
+    AWKERROR_FIELD_TOO_LONG
+    AWKERROR_FIELD_2BIG
+    AWKERROR_FIELD_NEGATIVE
+    AWKERROR_SYNTAX_ERROR
+    AWKERROR_UNRECOGNISED_VARIABLE
+    AWKERROR_UNBALANCED_BRACKETS
+    AWKERROR_DIV_BY_ZERO
+    AWKERROR_ARG_DOMAIN_ERROR
+    AWKERROR_ARG_SINGULARITY
+    AWKERROR_OVERFLOW
+End Enum
+
+''' <summary>Used in FileIO_Mod.21.vb.</summary>
+Public Enum CrmDataType
+    jctPump
+    jctCtlValveLiq
+    jctControlValveGas
+    jctControlValveTwoPhase
+    jctControlValveFullFlareTitan
+    jctControlValveHoneywell
+    jctHeatXgr
+    jctTank
+End Enum
+
+''' <summary>Used in ReliefValve.2.vb.</summary>
+Public Enum reliefvalveLossTypeEnum
+    reliefValveLossTypeConstantCV
+    reliefValveLossTypeConstantK
+    reliefValveLossTypeVariableCurveFit
+    reliefValveLossTypeVariableXY
+    reliefValveLossTypeVariableCv
+    reliefValveLossTypeConstantKv
+    reliefValveLossTypeVariableKv
+    reliefValveLossTypeEffectiveOrificeArea_API
+    reliefValveLossTypeEffectiveOrificeArea_BSI
+    reliefValveLossTypeEffectiveOrificeArea_General
+    reliefValveLossTypeConstantCdA
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum optOptimizeFlagEnum
+    optSizeOptFlag
+    optCostInOptFlag
+    optCostGenFlag
+    optDependentActionFlag
+End Enum
+
+''' <summary>Used in SOLVMOD2.5.vb.</summary>
+Public Enum jctypeEnum
+    objSPLITTER
+    objMANIFOLDGAS
+    objMIXTEE
+    objBEND
+    objTEE
+    objENTRANCESTANDARD
+    objVALVE
+    objEXIT
+    objPSV
+    objORIFICE
+End Enum
+
+''' <summary>Used in Optimization_Mod.5.vb.</summary>
+Public Enum jctypEnum
+    optJPump
+    optJControlValve
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eComponentCategory
+    Centrifugal
+    PositiveDisplacement
+    InterstageBleedPump
+End Enum
+
+''' <summary>Used in Tank.8.vb.</summary>
+Public Enum TankModelType
+    kTank
+    kTankFinite
+    kTankPipeEnd
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum PipeRoughnessEnum
+    ESPDMethod
+    Fraction
+    Smooth
+    HazenWilliams
+    ExplicitF
+    MITCrudeOil
+    MillerTurbulentFlow
+    Frictionless
+    Weymouth
+    PanhandleB
+    AbsoluteRoughness
+End Enum
+
+''' <summary>Used in AreaChange.frm.vb.</summary>
+Public Enum ExpandContractTypeEnum
+    juncExpansion
+    juncContraction
+    juncXXExpandContract
+End Enum
+
+''' <summary>Used in SolverLegObject.vb.</summary>
+Public Enum CritParamsEnum
+    CritParamsConingAndNotCriticalS1
+    CritParamsConingAndNotCriticalS2
+    CritParamsConingAndCritical
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum zUnitsEnum
+    unitsPercent
+    unitsAbsolute
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum nomGeometryEnum
+    nomGeomCylinder
+    nomGeomHelicalTube
+    nomGeomAnnulus
+    nomGeomNoncylinder
+End Enum
+
+''' <summary>Used in SolveMod.48.vb.</summary>
+Public Enum eToleranceType
+    ValueInSystemUnits
+    NotUsed
+End Enum
+
+''' <summary>Used in ModelData_Mod.6.vb.</summary>
+Public Enum eGSCGoalObject
+    eGroupMaxMin
+    eGroupSum
+    ePipe
+End Enum
+
+''' <summary>Used in Bend_Form.5.vb.</summary>
+Public Enum bendTypeEnum
+    bendTypeSmooth
+    bendTypeStandard
+    bendTypeMitre
+    bendTypeUser
+    bendTypeDarby3K
+    bendTypeEquivLength
+End Enum
+
+''' <summary>Used in CurveFit_Form.29.vb, Junction_Mod.8.vb, Optimization_Mod.13.vb.</summary>
+Public Enum UnitsEnum
+    unitsCubicFeet
+    unitsSquareFoot
+    unitsLb
+    unitsDollar
+    unitsArea
+    unitsLength
+    unitsTemperature
+    unitsPressure
+End Enum
+
+''' <summary>Used in SOLVMOD2.15.vb.</summary>
+Public Enum SolverLegType
+    PRV_JS
+End Enum
+
+''' <summary>Used in ASME97Steam_Mod.3.vb, ASME97Steam_Mod.4.vb, ASME97Steam_Mod.5.vb and 4 more.</summary>
+Public Enum PropertyType
+    iHeat
+    iThermalCond
+    iDensity
+End Enum
+
+''' <summary>Used in Scenario.10.vb.</summary>
+Public Enum PropertiesType
+    sysprop
+    settings
+    output
+    transientctrl
+    OptCtrl
+    DBConnection
+    VRControl
+    GSCControl
+    CostSettings
+    ExcelExportApply
+End Enum
+
+''' <summary>Used in PrimaryWindowTools.4.vb.</summary>
+Public Enum PipeTransSpecialOptions
+    SpecialOptionAlways
+    SpecialOptionCavPercentLength
+    SpecialOptionCavPercentLengthExceptFillingDraining
+    SpecialOptionCavityA
+    SpecialOptionCavityAExceptFillingDraining
+    SpecialOptionMassBalanceError
+    SpecialOptionSpare
+    SpecialSettlingSlurry
+    SpecialOptionIntegratedMagnitudeFP
+    SpecialOptionIntegratedMagnitudeFDParameters
+End Enum
+
+''' <summary>Used in Pump.6.vb.</summary>
+Public Enum ParameterTypesEnum
+    ParameterTypeSpeed
+    ParameterTypeFlowVol
+    ParameterTypeHeadRise
+    ParameterTypePressureRise
+    ParameterTypeCompressionRatio
+    parameterTypeControlPressure
+End Enum
+
+''' <summary>Used in GSCGoal.vb, ValveData.vb.</summary>
+Public Enum ParameterTypeEnum
+    Pressure
+    Flow
+    Heat
+    ValveKv
+    ParameterTime
+    ParameterAbsoluteTime
+End Enum
+
+''' <summary>Used in OutputControl_Form.10.vb.</summary>
+Public Enum OutputButtonIconEnum
+    rei_PipeIcon
+    rei_JctIcon
+    rei_Pump
+    rei_ValveIcon
+    rei_HeatExchangerIcon
+    rei_CostIcon
+    rei_PipeHeatTrans
+    rei_Slurry
+    rei_SlurryTrans
+    rei_Optimize
+End Enum
+
+''' <summary>Used in ValveInstance.vb.</summary>
+Public Enum MinorLossBaseAreaEnum
+    mlbUser
+    mlbUserDiam
+    mlbAttSolverArea
+    mlbAttReducedArea
+    mlbMaxSolverArea
+    mlbMaxReducedArea
+End Enum
+
+''' <summary>Used in ModelData_Mod.8.vb.</summary>
+Public Enum Jcteq
+    gencomp_JType
+    hexexchgr_JType
+    orifice_JType
+    reliefValve_JType
+    screen_JType
+    spray_JType
+    threeWayValve_JType
+    threeInlineCompositeWye_JType
+    valve_JType
+    venturi_JType
+End Enum
+
+''' <summary>Used in Bend_Form.4.vb.</summary>
+Public Enum JctModelTypeElbowEnum
+    JctModelSmoothElbow
+    JctModelStandardElbow
+    JctmodelMitredElbow
+    JctModelUserElbow
+    JctModelDarby3KElbow
+    JctModelEquivLengthElbow
+End Enum
+
+''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
+Public Enum FluidIndVarEnum
+    fluidIndVarTemperature
+    fluidIndVarMagneticField
+    fluidIndVarElectricField
+    fluidIndVarUnknown
+    fluidIndVarConCPerC
+    fluidIndVarSolids
+End Enum
+
+''' <summary>Used in Valve.10.vb.</summary>
+Public Enum BaseArea_Types
+    Bases_Reduced_Other
+    Bases_Expanded_Other
+    Bases_Reduced
+    Bases_Expanded
+End Enum
+
+''' <summary>Used in ExcelExportManager.5.vb.</summary>
+Public Enum exportTypesEnum
+    exportTransposedTable
+    exportSeriesColumn
+    exportOutputFolderTable
+    exportDataTable
+End Enum
+
+''' <summary>Used in SOLVMOD2.26.vb.</summary>
+Public Enum enumProgramFluid
+    APP_FLUID_USER
+    APP_FLUID_AFT
+    APP_FLUID_STEAM
+    APP_FLUID_REFPROP
+    APP_FLUID_CHEMLIB
+End Enum
+
+''' <summary>Used in Output_Mod.7.vb, SolveMod.48.vb.</summary>
+Public Enum eSolutionMethod
+    MACH_NO_MARCH_SOLUTION
+    LENGTH_MARCH_SOLUTION
+    MACH_NO_MARCH_LENGTH_LIMIT_SOLUTION
+    LENGTH_MARCH_MACH_NO_LIMIT_SOLUTION
+    LUMPED_ADIABATIC_SOLUTION
+    LUMPED_ISOTHERMAL_SOLUTION
+    constant_density
+    isenthalpic
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb, SOLVMOD2.27.vb.</summary>
+Public Enum eJctType
+    jcConstantPressure
+    langValve
+    langBC
+    langClosed
+    langJPump
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum ValveLossDataType
+    LossVsCv
+    LossVsCurve
+    LossVsIntCurve
+    Kv
+    LossByKvalue
+End Enum
+
+''' <summary>Used in SolveMod.90.vb.</summary>
+Public Enum SolutionStatusEnum
+    PipeIsBad
+    BeforeSecondJctSolved
+    SecondJctSolved
+    JctIsBad
+End Enum
+
+''' <summary>Used in GSCGoal.vb, SolveMod.78.vb.</summary>
+Public Enum PumpControlTypeEnum
+    ConstantFlow
+    SpeedControl
+    FlowControl
+    FlowControlAtReversedPumps
+    DischargePressureControl
+    DiffPressureAtSealControl
+    SuctionPressureControl
+    DiffPressureAtShaftControl
+End Enum
+
+''' <summary>Used in GraphData_Form.15.vb.</summary>
+Public Enum PressureParameter
+    HeadFriction
+    HeadTotal
+    I_m
+    J_m
+    PressureFriction
+    PressureTotal
+    SEC
+    Tau
+End Enum
+
+''' <summary>Used in RENVEVIAGraphFunctions.vb, SolveMod.39.vb.</summary>
+Public Enum PipeOutputTypeEnum
+    PipeOutputType_ConcentrationMassBased
+    PipeOutputType_ConcentrationMoleBased
+    PipeOutputType_StaticSaturationTemperature
+    PipeOutputType_StagnationSaturationTemperature
+    PipeOutputType_StaticSubCooling
+    PipeOutputType_StagnationSubCooling
+    pipeOutputSegment
+    pipeAllNodes
+End Enum
+
+''' <summary>Used in ControlValve.10.vb.</summary>
+Public Enum JctSelfCntedValveEnum
+    JCT_CV_FULL_RANGE
+    JCT_CV_OTV_CONST_DP
+    JCT_CV_MASS_FLOW
+    JCT_CV_CONST_DP
+End Enum
+
+''' <summary>Used in HeatExchanger.11.vb.</summary>
+Public Enum HexTypeEnum
+    DesignBasisHeatRate
+    DischargeTemperature
+    DischargeQuality
+    TemperatureRise
+    EnthalpyRise
+    VariableHeatRate
+    PartialVaporization
+    AdjustedDischargeStatus
+    MaxEvapHeatRate
+End Enum
+
+''' <summary>Used in ExcelExportManager.9.vb.</summary>
+Public Enum ExcelExportItemTypeEnum
+    SourceParameterSingle
+    SourceParameterList
+    SourceParameterListAllOutputs
+    SourceParameterListAllOutputsList
+End Enum
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Public Enum ControlTime
+    Time
+    SingleEvent
+    Cyclic
+    Periodic
+End Enum
+
+''' <summary>Used in AreaChange.vb.</summary>
+Public Enum AutoSizeOptionEnum
+    autosizeType
+    autosizeCostIncluded
+    autosizeCostOnly
+    autosizeDisabled
+End Enum
+
+''' <summary>Used in TransEventManager_Form.vb, Valve_Form.11.vb.</summary>
+Public Enum transEvent
+    user_mulcon
+    time_
+    fld_
+    fld_fd
+End Enum
+
+''' <summary>Used in Pipe_Form.4.vb.</summary>
+Public Enum pipeHTResistanceEnum
+    pipeHTBuried
+    pipeHTSimple
+    pipeHTElement
+    pipeHTParallel
+    pipeHTSeries
+    pipeHTEnds
+    pipeHTUserAdded
+End Enum
+
+''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+Public Enum geEDT_PipeHTFields
+    gePipeHTMode
+    gePipeHTInsulationLayerMode
+    gePipeHTApplied
+    gePipeHTConvectionModel
+    gePipeHTThermalConductivity
+    gePipeHTThickness
+    gePipeHTWattedPercent
+    gePipeHTChangeMode
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum fgrYValues
+    fgrPres1
+    fgrPres2
+End Enum
+
+''' <summary>Used in GSCGoal.vb.</summary>
+Public Enum ecPumpTypeEnum
+    givenQ
+    BestEffPt
+    UsePumpCurves
+    FixedPressureRise
+    FixedHeadRise
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eOoperatingRegionSourceType
+    eUnDefined
+    eUserSpecified
+    eHI963_ns_lt_4500
+    eHI963_4500_lt_ns_lt_7000
+    eHI963_7000_lt_ns_lt_10000
+    eHI963_ns_gt_10000
+    eAPI610Operating
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+Public Enum XY_ValueEnum
+    XY_YValue1
+    XY_YValue2
+End Enum
+
+''' <summary>Used in AreaChange.vb.</summary>
+Public Enum TypePopUpType
+    datagridType
+End Enum
+
+''' <summary>Used in AssignedFlow_Form.6.vb.</summary>
+Public Enum Transient_Type
+    DualSequential
+    TimeBased
+    SingleBased
+End Enum
+
+''' <summary>Used in CheckValve.2.vb.</summary>
+Public Enum TransientValveSeriesEnum
+    TransOpenValveSeries
+    TransCloseValveSeries
+End Enum
+
+''' <summary>Used in Pump.22.vb, SOLVMOD2.26.vb.</summary>
+Public Enum StagnationEnum
+    USE_STATIC
+    USE_STAGNATION
+    TotalTemp
+End Enum
+
+''' <summary>Used in PumpSuggestForm.3.vb.</summary>
+Public Enum PumpCurveCalcTypeEnum
+    CurveFitTypeParabolicPlusDirectHead
+    CurveFitInterpolated
+End Enum
+
+''' <summary>Used in Pipe_Cls.25.vb.</summary>
+Public Enum PipeOptimization
+    ptpOptNone
+    ptpOptimizeOnlyCost
+    ptpOptimizeNDesigns
+    ptpOptimizeOther
+    ptpOptimizeCostNotInSizing
+End Enum
+
+''' <summary>Used in Optimization_Mod.7.vb.</summary>
+Public Enum PipeConstraintTypeEnum
+    GreaterThanFlowRate
+    EqualToFlowRate
+    GreaterThanPressure
+    EqualToPressure
+    GreaterThanStaticPressure
+    EqualToStaticPressure
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum OutputDirection
+    inDirection
+    outDirection
+End Enum
+
+''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+Public Enum OpenCloseTypeConstants
+    Snap
+    Time
+    Pressure
+    NeverCloses
+End Enum
+
+''' <summary>Used in AreaChange.vb.</summary>
+Public Enum JctPropertiesEnum
+    jctpropConnectionsDefined
+    jctpropConnectionsUndefined
+    jctpropValueNotDefined
+    jctpropValueDefined
+End Enum
+
+''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+Public Enum JReliefValveOpeningClosingTypeEnum
+    SnapAtSetpoint
+    AtConstantRate
+    UserdefinedCurve
+    Never
+End Enum
+
+''' <summary>Used in Pipe_Form.9.vb.</summary>
+Public Enum HeatTransferValues
+    nconstantflux
+    nconstanttemp
+    nconstantinsulatedsurface
+    nconstantinsulatedsurfaceconvection
+    nconstantinsulatedsurfaceconvectiontracing
+    nconstantsurfaceconvection
+    nconvection_AddnlLength
+    nconvectionspecifiedU
+End Enum
+
+''' <summary>Used in AFTAPIService.vb, Pipe_Cls.15.vb, RefProp.vb and 2 more.</summary>
+Public Enum FluidTypeEnum
+    RefPropFluid_SINGLE
+    RefpropFluid_MIXTURE
+    Mixture_1
+    User
+    Alias_Renamed
+    FluidTypeCHEMPAK_UserSupplied
+    FluidTypeCHEMPAK_Standard
+    FluidTypeNbsRefprop
+    FluidTypeNistRefprop
+    FluidTypeBayerLiquor
+    FluidTypeChempak
+End Enum
+
+''' <summary>Used in Pump.10.vb.</summary>
+Public Enum ComponentTransientCalcPaths
+    SINCLAIR_POLYNOMIAL_CENTRIFUGAL_CORRECTIONFACTORS
+    FOUR_QUADRANT_CORRECTIONFACTORS
+    SINCLAIR_FRICTIONFAC_CENTRIFUGAL_CORRECTIONFACTORS
+    STANDARD_PUMP_CURVE_CORRECTIONFACTORS
+End Enum
+
+''' <summary>Used in SolveMod.78.vb.</summary>
+Public Enum CheckValveStateEnum
+    CheckValveOpen
+    CheckValveClosed
+End Enum
+
+''' <summary>Used in SolveMod.57.vb.</summary>
+Public Enum BalanceEnum
+    BalanceAbs
+    BalanceRel
+    BalanceAbs_OR_Rel
+    BalanceAbs_AND_Rel
+End Enum
+
+''' <summary>Used in Junction_Mod.2.vb.</summary>
+Public Enum optStateTypeEnum
+    optStateTypeControlling
+    optStateTypeLostControlOpen
+    optStateTypeLostControlClosed
+    optStateTypeOpen
+    optStateTypeClose
+    optStateTypeOpening
+    optStateTypeClosing
+End Enum
+
+''' <summary>Used in SolveMod.49.vb.</summary>
+Public Enum liComponentTypeNumber
+    aSprayJunction
+    aReliefValve
+    aCompressor
+    aPump
+    aVolBalJct
+End Enum
+
+''' <summary>Used in AreaChange.vb.</summary>
+Public Enum iChangeType
+    jctablchgConicalChange
+    jctablchgAbruptChange
+End Enum
+
+''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+Public Enum geConductivityInputSource
+    Library_Input
+    User_Input
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum eventparamTypeEnum
+    eventparamNone
+    eventparamString
+    eventparamNumber
+    eventparamIntList
+    eventparamInteger
+End Enum
+
+''' <summary>Used in Output_Mod.7.vb.</summary>
+Public Enum eUnitTypes
+    eLENGTH = 0
+    eTEMPERATURE = 7
+    eCONCENTRATION = 100
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.4.vb.</summary>
+Public Enum eSpecWinField
+    SpecWinRedrawAll
+    SpecWinRedrawImages
+    SpecWinRedrawCurves
+    SpecWinRedrawGrids
+End Enum
+
+''' <summary>Used in SolveMod.86.vb.</summary>
+Public Enum diaPumpCtrl
+    Speed
+    FlowVol
+    Qcm
+    PD
+    PctRPM
+    Spd_DPQ
+    Spd_Q_Psi
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb, Pipe_Form.4.vb, Pump_Form.20.vb and 1 more.</summary>
+Public Enum VariablePropertiesEnum
+    PropertiesConstant
+    PropertiesFunctionPT
+    PropertiesFunctionH
+    CONSTANT_PROPERTIES
+    PropertiesVariable
+End Enum
+
+''' <summary>Used in ComponentData.18.vb, HeatExchanger.11.vb, HeatExchanger.2.vb and 16 more.</summary>
+Public Enum RoughnessType
+    General
+    Darcy
+    Hazen
+    manning
+    SIE
+    FriFac
+    BlasiusCF
+End Enum
+
+''' <summary>Used in SolveMod.28.vb, SolveMod.78.vb.</summary>
+Public Enum ReliefValveTypeEnum
+    rlfvlvtypeDischargeAtmosphere
+    rlfvlvtypeConnection
+    rlfvlvtypeBurst
+    PilotOp
+    ConvSpring
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum PumpControlType
+    typePumpControlSpeed
+    typePumpControlDischargePressure
+    typePumpNPSHAAtInlet
+    typePumpControlFlowRateSuction
+    typePumpControlFlowRateDischarge
+    typePumpControlSuctionPressure
+    typePumpControlNonSuctionLimitedOption
+End Enum
+
+''' <summary>Used in Optimization_Mod.13.vb, SizingObjective_UC.2.vb, SolveMod.76.vb.</summary>
+Public Enum OptimizeLevelEnum
+    optoptZero
+    OLCostOnly
+    OLReportOnly
+    OLDiscrete
+    OLContinious
+    SizeDiscrete
+End Enum
+
+''' <summary>Used in Pump.17.vb.</summary>
+Public Enum OptimizationFlagEnum
+    SizeOnly
+    Cost
+    OptimizeSize
+End Enum
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Public Enum LossType_CvKv
+    None
+    Cv
+    KvConstant
+    K
+End Enum
+
+''' <summary>Used in SolveMod.84.vb, Valve_Cls.vb.</summary>
+Public Enum JctSpecialConditionEnum
+    JctSpecialConditionNone
+    jctSPECOpenCheckValve
+    jctSPECnone
+End Enum
+
+''' <summary>Used in SolveMod.29.vb.</summary>
+Public Enum JctDeltasEnum
+    EnthDiff
+    PressureDiff
+    specvolDIFF
+    TempDiff
+    sonicveldIFF
+    Surf_TensionDiff
+    Alpha
+End Enum
+
+''' <summary>Used in StartupControl_Form.7.vb.</summary>
+Public Enum FluidDatabaseTypeEnum
+    fluiddbRENVEVIA
+    fluiddbChempak
+    fluiddbChempakUser
+    fluiddbRefpropComp
+    fluiddbRefpropMix
+    fluiddbSteam
+    fluiddbRK
+End Enum
+
+''' <summary>Used in MDI_Form.22.vb.</summary>
+Public Enum FANSModeEnum
+    Liquids_Mode
+    Natural_Gas_Mode
+    SteamModel
+    Air_Model
+    WholeObject_Mode
+End Enum
+
+''' <summary>Used in SOLVMOD2.35.vb.</summary>
+Public Enum DatabaseSources
+    projectDatabase
+    UDF
+    internalDatabase
+    otsgDatabase
+    COOLprop
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.3.vb.</summary>
+Public Enum ChartsAppTypeEnum
+    Fathom
+    GasNetworks
+End Enum
+
+''' <summary>Used in ControlValve_Form.3.vb, JoinManager.vb, Optimization_Mod.9.vb and 5 more.</summary>
+Public Enum specialConditionEnum
+    noflowAFT
+    ClosedPipe
+    ClosedJunction
+    DisconnectedJunction
+    Normal
+    Closed
+    Open_Renamed
+    specialConditionNone
+    specialConditionFailedClosed
+    specialConditionFailedOpen
+    specialConditionLinestart
+    specialConditionFailingPressureBoundary
+    specialConditionIgnoreRelief
+    ConditionNone
+    ConditionClosed
+    ConditionOpen
+    GSA
+    PMP_Off
+    SpecialConditionXTSPRV
+    SPECIALCOND_OPEN
+    SPECIALCOND_CLOSED
+End Enum
+
+''' <summary>Used in Bend_Form.2.vb, GeneralComponent_Form_PART6.vb, Optimization_Mod.5.vb and 1 more.</summary>
+Public Enum optimizeflagEnum
+    optFixed
+    optLinked
+    JctDoNotIncludeCost
+    JctJustReportCost
+    JctIncludeSizingAndCost
+    optimizeflagNone
+    optimizeflagReportOnly
+    optimizeflagOnlyCategory
+    optimizeNone
+    optimizeCostReportOnly
+    optimizeAll
+End Enum
+
+''' <summary>Used in Bookmark.vb, DBCreate_Cost_Form.7.vb, DiagramTreeNodeDetailItem.vb and 1 more.</summary>
+Public Enum ObjTypeEnum
+    JctTag
+    PipeTag
+    Pipe
+    Junction
+    jcttypeEnergyPower
+    jcttypeMechEnergyPower
+    jcttypeMechEnergyStation
+    jcttypeCustomJct
+    jcttypePump
+End Enum
+
+''' <summary>Used in CheckValve.7.vb, HeatExchanger.9.vb.</summary>
+Public Enum pressureEnum
+    HeadLoss
+    notDefined
+    gaugePressureType
+End Enum
+
+''' <summary>Used in Junction_Mod.2.vb.</summary>
+Public Enum optOperatorTypeEnum
+    optOperatorTypeGreaterThan
+    optOperatorTypeGreaterThanOrEqual
+    optOperatorTypeEqual
+    optOperatorTypeLessThanOrEqual
+    optOperatorTypeLessThan
+    optOperatorTypeStateEquals
+End Enum
+
+''' <summary>Used in DBCreate.frm.vb.</summary>
+Public Enum optMatDBTypeEnum
+    optMatDBTypeDefault
+    optMatDBTypeSTP
+End Enum
+
+''' <summary>Used in Optimization_Mod.9.vb.</summary>
+Public Enum optLEVELSEnum
+    optLEVELNone
+    optLEVELdependent
+    optLEVELreportonly
+    optLEVELsizecost
+    optLEVELconty
+    optLEVELdiscrete
+End Enum
+
+''' <summary>Used in SolveMod.51.vb.</summary>
+Public Enum jValveStateEnum
+    jValveStateOpening
+    jValveStateOpen
+End Enum
+
+''' <summary>Used in JunctionCommon.2.vb.</summary>
+Public Enum geEnumShowOptions
+    geJunctionNo
+    geJunctionName
+End Enum
+
+''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+Public Enum geCommon_TrueFalseList
+    True_Enum
+End Enum
+
+''' <summary>Used in CurveFit_Form.12.vb.</summary>
+Public Enum fluidPropertyIndependentVariableEnum
+    PropPressure
+    propDensity
+    propSpecificEnergy
+    propSonicVelocity
+    PropConcentrationWt
+    PropConcentrationVol
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum fgrParamNo
+    fgrParamXLength
+End Enum
+
+''' <summary>Used in ReliefValve_Form.16.vb.</summary>
+Public Enum enuBaseAreaType
+    KeepAsIs
+    Entrance
+    [Exit]
+    InletPipeAverage
+    Area
+    Diameter
+End Enum
+
+''' <summary>Used in Valve_Form.11.vb.</summary>
+Public Enum eTransientxSource
+    Time
+    JunctionEvent_1
+    JunctionEvent_2
+    JunctionEvent_3
+End Enum
+
+''' <summary>Used in SolveMod.48.vb.</summary>
+Public Enum eTVIndex
+    VariableFlow
+    PercentDesign
+    Pressure
+    CircuitEnthalpyTemperature
+End Enum
+
+''' <summary>Used in Scenario.3.vb.</summary>
+Public Enum eSizingOptimization
+    SizingAccess
+    Undefined
+    OptimizeAccess
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.vb.</summary>
+Public Enum ePrecision
+    eUseParamPrecision
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.vb.</summary>
+Public Enum eParam
+    Flow
+    Mass_Flow
+    HGL
+    Pressure
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.vb.</summary>
+Public Enum eJctUse
+    Use
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum eJctEvents
+    jevSpeedcontrol
+    jevSupplyTankLevel
+    jevPressureMode
+End Enum
+
+''' <summary>Used in Tank.7.vb.</summary>
+Public Enum eAppID
+    RENVEVIA_ArrowNET
+    RENVEVIA_Mercury
+End Enum
+
+''' <summary>Used in ReliefValve.2.vb.</summary>
+Public Enum baseareaTypeConstants
+    baseareaPipeUpstream
+    baseareaPipeDownstream
+    baseareaCustom
+    basediameterCustom
+    baseareaPipeUpstreamReduced
+    baseareaPipeDownstreamReduced
+End Enum
+
+''' <summary>Used in CheckValve.vb, Valve.2.vb.</summary>
+Public Enum baseAreaEnum
+    baseAreaUserUPStream
+    baseAreaUserDnStream
+    baseAreaPipeUpstream
+    baseAreaPipeDnstream
+    baseAreaPipeUpstreamReduced
+    baseAreaPipeDnstreamReduced
+    udefBaseAreaEnum
+    udefBaseDiameterEnum
+    baseUpstreamPipeArea
+    baseDownstreamPipeArea
+    baseUpstreamPipeAreaRed
+    baseDownstreamPipeAreaRed
+End Enum
+
+''' <summary>Used in AssignedFlow_Form.4.vb.</summary>
+Public Enum XPrefUnitSub_Mod
+    FlowPrefUnit
+End Enum
+
+''' <summary>Used in ModelData_Mod.4.vb.</summary>
+Public Enum WindowsEnum
+    OutputDataEntry
+    ModelDataEntry
+End Enum
+
+''' <summary>Used in Pipe_Form.4.vb.</summary>
+Public Enum VariablesModeledEnum
+    VariablesNotModeled
+    VariablesModeled
+End Enum
+
+''' <summary>Used in ReliefValve.12.vb.</summary>
+Public Enum ValveTypeCs
+    ValveType_Pilot
+    ValveType_Modulate
+End Enum
+
+''' <summary>Used in ReliefValve_Form.9.vb.</summary>
+Public Enum UnitsOfMeasureCategory
+    Time = 24
+    Cv = 31
+    Kv = 40
+End Enum
+
+''' <summary>Used in Pipe_Cls.21.vb.</summary>
+Public Enum UnitsNumberEnum
+    unitsTemperature
+    unitsTemp2
+    unitsPressure
+    unitsDiffPressure
+    unitsHead
+    unitsPD
+End Enum
+
+''' <summary>Used in Pipe_Form.5.vb.</summary>
+Public Enum UnitParameter
+    ufLength
+    ufEquivalentLengthFctr
+End Enum
+
+''' <summary>Used in ReliefValve.12.vb.</summary>
+Public Enum TransientStateCs
+    TransientState_Closing
+    TransientState_Open
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum TransientEventConstants
+    JunctionTank
+    NodeTank
+    JunctionFlowinByNode
+End Enum
+
+''' <summary>Used in SOLVMOD2.10.vb.</summary>
+Public Enum ThermalEffTypeEnum
+    IsothermalInput
+    PolytropicInput
+    ThermalEffDecimalInput
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum StartTransientOnEventConstants
+    Time
+    [Single]
+    DualCyclic
+    DualSequential
+End Enum
+
+''' <summary>Used in AS_SolutionMethodUC.4.vb, SOLVMOD2.24.vb, SolveMod.65.vb and 1 more.</summary>
+Public Enum SolutionMethodEnum
+    SolutionMethod_SolveAutomatic
+    LinearTheory
+    Linearized
+    ManualSolutionMethod
+    IsothermalPipeModel
+    NodeEnergyBalanceMethod
+    PressureLoss
+    ModifiedPressureLoss
+    AdiabaticSteamSolution
+    LNSrchOnAllFlows
+End Enum
+
+''' <summary>Used in Pump_Form.21.vb.</summary>
+Public Enum RENVEVIAApplication
+    Pump
+    Compressor
+End Enum
+
+''' <summary>Used in Pump.6.vb.</summary>
+Public Enum PumpTransientMethods
+    TransientCheck
+    TransientCheckBidirectional
+    TransientIntegerTypeStartup
+    TransientIntegerTypeStartupCheck
+    TransientIntegerTypeTrip
+    TransientIntegerTypeTripCheck
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum PumpCurveFitTypeEnum
+    Coefficients
+    XYData
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+Public Enum PressJctEventTypeEnum
+    PressJctTimeEvent
+    PressJctSingleEvent
+    PressJctDualCyclicEvent
+    PressJctDualSequentialEvent
+End Enum
+
+''' <summary>Used in Pump_Form.9.vb.</summary>
+Public Enum ParameterDex
+    Transient_Time
+End Enum
+
+''' <summary>Used in Pipe_Form.4.vb.</summary>
+Public Enum OptimizeUserLockedEnum
+    NotUserControlled
+    UserLocked
+    UserControlled
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum OptimizeEnumValue
+    NoCalculation
+    HGLCost
+    CostOnlyWithHGL
+    HGLOptimization
+End Enum
+
+''' <summary>Used in Optimization_Mod.14.vb, SolveMod.76.vb.</summary>
+Public Enum OptimizationMethodEnum
+    OptimizationMethodDOT
+    OptimizationMethodMod_DOT
+    OptimizationMethodMod_CONMIN
+    OptimizationMethodSLSQP
+    OptimizationMethodGA
+    Penalty
+End Enum
+
+''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
+Public Enum ObjectLayerLibrary
+    LayOBJ_Pipe
+    LayOBJ_Junction
+End Enum
+
+''' <summary>Used in AreaChange.frm.vb.</summary>
+Public Enum ObjOptimizeFlagEnum
+    objoptimizeFlag_DoNotInclude
+    objoptimizeFlag_CostReportOnly
+    objoptimizeFlag_IncludeAll
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.10.vb.</summary>
+Public Enum LossMethod
+    Undefined
+    LossFromConstant
+    lossFromDetail
+    lossFromTable
+    lossFromGeometry
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.3.vb.</summary>
+Public Enum JctBaseAreaTypesEnum
+    bCustom
+    bcurrentLarger
+    bUpstreamPipe
+    bDwnstrPipe
+    bareanumber
+    bdiameternumber
+End Enum
+
+''' <summary>Used in GSCGoal.vb.</summary>
+Public Enum JRoutputEnum
+    P
+    Q
+    Qht
+    kv
+    PdropCurrent
+    VCoeffCurrent
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.4.vb, HeatExchanger_Form.9.vb.</summary>
+Public Enum FrictionTypeEnum
+    Diameters
+    Resistance
+    Roughness
+    RelativeRoughness
+    FrictionFactor
+    Direct
+End Enum
+
+''' <summary>Used in SolveMod.67.vb.</summary>
+Public Enum FlowModelEnum
+    FlowModelSingleComponent
+    FlowModelFrozen
+End Enum
+
+''' <summary>Used in FileIO_Mod.7.vb.</summary>
+Public Enum FileSearchIndexEnum
+    index8LocalAppData
+    index1AppPath
+End Enum
+
+''' <summary>Used in Output_Mod.3.vb.</summary>
+Public Enum DisplayStatusEnum
+    notShown
+    shownNeedsValue
+    shownTOTAL
+End Enum
+
+''' <summary>Used in Pump_Form.18.vb.</summary>
+Public Enum ControlEnum
+    tpcControlHead
+    tpcControlPressure
+    tpcControlFlow
+    tpcControlMassFlow
+    tpcControlSuctionHead
+    tpcControlSuctionPressure
+End Enum
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Public Enum ConditionType
+    ValveOpenPct
+    ValveAreaPct
+    ValveFlowPct
+End Enum
+
+''' <summary>Used in Venturi_Form.6.vb.</summary>
+Public Enum CommonSheetUserBaseAreaTypesEnum
+    uba_None
+    uba_CalcFromArea
+    uba_FlowArea
+    uba_CalcFromDia
+    uba_Area
+    uba_Diameter
+End Enum
+
+''' <summary>Used in MDI_Form.6.vb.</summary>
+Public Enum CheckListConstants
+    CL_FluidProperties
+    CL_ProjectSettings
+    CL_TransientControls
+End Enum
+
+''' <summary>Used in Pump.5.vb.</summary>
+Public Enum CSTMTransient
+    ABSOLUTETIME
+    SINGLEEVENT
+    PERIODICDUALEVENT
+    SEQUANTIALDUALEVENT
+    None
+    IgnoreData
+End Enum
+
+''' <summary>Used in GraphList_Form.3.vb, MDI_Form.23.vb, Tank_Form.8.vb.</summary>
+Public Enum ApplicationEnum
+    Fan_Application
+    Aerodynamics
+    BlockValve
+    JetTankerUnloading
+    Xylem_Water_Solutions
+    DesignWater
+End Enum
+
+''' <summary>Used in Output_Mod.3.vb.</summary>
+Public Enum AccuracyEnum
+    Standard
+    High
+End Enum
+
+''' <summary>Used in SolveMod.38.vb.</summary>
+Public Enum AFTOutput
+    AFT_YES
+End Enum
+
+''' <summary>Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb.</summary>
+Public Enum pipeGeometries
+    Cylinder
+    Coil
+    Rectangle
+    Open_Rectangular
+    Closed_Rectangular
+    cylindrical
+    Rectangular
+    noncylindrical
+    Annular
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum reliefvalveOpenCloseEnum
+    reliefvalveOpen
+    reliefvalveClosed
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum ePositiveDisplacementFlowrateTypes
+    eSteadyStateFlowrate
+    ePeriodicFlowrate1_Simple
+    ePeriodicFlowrate2
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum ePipeGeometry
+    Circular
+    Annular
+    Semicircular
+    OvalCoil
+    Duct
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.4.vb, SizingDesignRequirements_UC.10.vb.</summary>
+Public Enum eModel
+    Pump = 17
+    ControlValve = 9
+    JTank = 2
+    JFlowKnown = 3
+    JBranch = 1
+    JExpansion = 100
+    JContraction = 101
+    JOrifice = 12
+    JPresKnown = 4
+    JUndefined = 102
+End Enum
+
+''' <summary>Used in Pipe_Cls.25.vb.</summary>
+Public Enum eGeometryType
+    gtCylinder
+    gtConcentricPipes
+    gtRectangularDuct
+    gtCoil
+    gtDuctRound
+End Enum
+
+''' <summary>Used in VisualReportControl_Form.9.vb.</summary>
+Public Enum eDisplayType
+    Input
+    ComputedXTS
+    Output
+    Transient
+End Enum
+
+''' <summary>Used in Pump_Form.4.vb.</summary>
+Public Enum cDISPLAY_UNITS
+    Time = 24
+    Length = 0
+    Percent = 22
+End Enum
+
+''' <summary>Used in PrimaryWindowTools.vb.</summary>
+Public Enum WindowNameEnum
+    Workspace
+    Input
+    Output
+    PlotTab
+    Visual
+End Enum
+
+''' <summary>Used in Venturi_Form.6.vb.</summary>
+Public Enum VentoriLossMethodEnum
+    lmVentCurveCoeff
+    lmVentEnterKconstant
+    lmVentLossMultiplier
+End Enum
+
+''' <summary>Used in Tank.2.vb.</summary>
+Public Enum VariableEnum
+    Pressure
+    Temperature
+    Length
+    Area
+End Enum
+
+''' <summary>Used in Optimization_Mod.7.vb, ReliefValve_Cls.vb.</summary>
+Public Enum ValveTypeEnum
+    FullOpen
+    BackPressureRelief
+    ValveTypeClosed
+    ValveTypeRestricted
+End Enum
+
+''' <summary>Used in ReliefValve.12.vb.</summary>
+Public Enum ValveClosingCs
+    ValveClosing_Instant
+    ValveClosing_User
+End Enum
+
+''' <summary>Used in JunctionCommon.3.vb.</summary>
+Public Enum UnitsConversionEnum
+    unitsLength = 0
+    unitsTime = 24
+End Enum
+
+''' <summary>Used in AssignedPressure.vb, AssignedPressure_Form.frm.vb.</summary>
+Public Enum UnitTypes
+    tim
+    cTimeUnits
+End Enum
+
+''' <summary>Used in Units_Mod.7.vb.</summary>
+Public Enum UnitCurrentStatusEnum
+    UnitCurrentlyAvailable
+    UnitNotLoaded
+End Enum
+
+''' <summary>Used in SolveMod.27.vb.</summary>
+Public Enum SpecialJctConditionEnum
+    specialjctcondFullyClosed
+    specialjctcondNone
+    specialjctcondOpenNoLoss
+    specialjctcondOpen
+End Enum
+
+''' <summary>Used in GraphData_Form.22.vb.</summary>
+Public Enum SelectType
+    pipe_SelectAll
+    pipe_SelectInvert
+    pipe_SelectNone
+    pipe_SelectSpecial
+    pipe_SelectWkspChecked
+End Enum
+
+''' <summary>Used in ImpulseImport.8.vb.</summary>
+Public Enum ScenarioActionTypeEnum
+    scenarioActionTypeCopyToScenario
+    scenarioActionTypeCopyToParent
+End Enum
+
+''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+Public Enum ReliefValveDataTypeConstants
+    LinearData
+    NonlinearData
+End Enum
+
+''' <summary>Used in Junction_Mod.12.vb, Pump.10.vb, Pump.11.vb and 17 more.</summary>
+Public Enum PumpType
+    FanPump
+    Flow
+    PumpTypeFan_Industrial
+    PumpTypeFan_Commercial
+End Enum
+
+''' <summary>Used in WorkspaceLayers_ColorMap_Form.4.vb.</summary>
+Public Enum PipeTransientOptions
+    None
+    Cavitation
+    DSMOD
+    Settling
+    QAVOL
+End Enum
+
+''' <summary>Used in Junction_Mod.8.vb.</summary>
+Public Enum PipeShapeEnum
+    pipeCircular
+    pipeAnnular
+    pipeNonCircularClosed
+    pipeRectangularClosed
+    pipeUserInput
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.14.vb.</summary>
+Public Enum OutputExportObject
+    STEADY_STATE_RPT_OBJ_FORCE_SUM_PIPE_OUTPUT
+    STEADY_STATE_RPT_OBJ_FORCE_SUM_MANIFOLD_OUTPUT
+    STEADY_STATE_RPT_OBJ_PIPE_OUTPUT
+    STEADY_STATE_RPT_OBJ_PIPE_SUMMARY_TABLE
+    TRANS_RPT_OBJ_FORCE_SUM
+End Enum
+
+''' <summary>Used in Optimization_Mod.4.vb, SolveMod.76.vb.</summary>
+Public Enum OptimizeStatusEnum
+    Discrete
+    optimizeStateBestFeasibleButNotOptimal
+End Enum
+
+''' <summary>Used in ModelData_Mod.8.vb.</summary>
+Public Enum LossTypeEnumerations
+    GeneralElementEq
+    OrificeEq
+    ValveEq
+End Enum
+
+''' <summary>Used in ReliefValve.12.vb.</summary>
+Public Enum LossTypeCs
+    LossType_Control
+    LossType_OrificeArea
+End Enum
+
+''' <summary>Used in SolveMod.8.vb.</summary>
+Public Enum JunctionOutputEnum
+    joutEff
+    joutSpecialCondition
+    joutPSVPCVMethod
+    joutNRVAmount
+    joutNRVNoExitAmount
+End Enum
+
+''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+Public Enum JReliefValveTypeEnum
+    Internal_Valve
+    Exit_Valve
+    Inline_Exit_Valve
+End Enum
+
+''' <summary>Used in SolveMod.35.vb.</summary>
+Public Enum HTCorrelationEnum
+    DittuBoelter
+    Gnielski
+    ChurchillBern
+    ChurchillChu_Horizontal
+    ChurchillChu_Vertical
+End Enum
+
+''' <summary>Used in Junction_Mod.13.vb.</summary>
+Public Enum GetCustomDisplayUnitEnum
+    CustomDisplayUnit_Length
+    CustomDisplayUnit_Pressure
+    CustomDisplayUnit_VolumeFlow
+    CustomDisplayUnit_MassFlow
+    CustomDisplayUnit_Velocity
+End Enum
+
+''' <summary>Used in Pipe_Cls.5.vb.</summary>
+Public Enum GeomTypeEnum
+    gtCYLINDER
+    gtDOUBLE_PIPE
+    gtOPENCHANNEL
+    gtWOUNDCOIL
+    gtRECTDUCT
+End Enum
+
+''' <summary>Used in Pump.22.vb.</summary>
+Public Enum GSCFlowDrvParamEnum
+    gscOutput_PumpSpeed
+    gscOutput_PumpFlow
+    gscOutput_PumpHead
+    gscOutput_PumpPressure
+    gscOutput_PumpControl
+End Enum
+
+''' <summary>Used in Pipe_Form.9.vb.</summary>
+Public Enum FrictionValues
+    nUser_Specified
+    nStandardFriction
+    nFITTINGLOSSX
+    nFITTINGLOSSXR
+    nNETOLINEUNSTEADY
+End Enum
+
+''' <summary>Used in FileIO_Mod.13.vb.</summary>
+Public Enum FluidTypes
+    CPIdealGas
+    CPLEGas
+    CPSolid
+    CPFluid
+    CPRealGasMix
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.5.vb, AnalysisSetup_Form.9.vb, DBCustom_Mod.4.vb and 11 more.</summary>
+Public Enum FluidType
+    bayerSolutionOrMEC
+    AFTFluid
+    LatestREFPROP
+    REFPROP
+    SingleFluid
+    MixedFluid
+    RealFluid
+    MixtureFraction
+    FlowAssurance
+End Enum
+
+''' <summary>Used in SOLVMOD2.26.vb.</summary>
+Public Enum Flow_Group
+    FLOW_VARIABLE
+    FLOW_DEPENDENT
+    FLOW_INFLOW
+    FLOW_OUTFLOW
+    FLOW_CLOSED
+End Enum
+
+''' <summary>Used in GraphData_Form.15.vb, GraphData_Form.24.vb.</summary>
+Public Enum FlowParameter
+    Mass
+    Velocity
+    Volume
+    EightVD
+End Enum
+
+''' <summary>Used in SOLVMOD2.27.vb.</summary>
+Public Enum FlowGroupEnum
+    VG
+    DG
+    IFG
+    OFG
+    ClosedLeg
+End Enum
+
+''' <summary>Used in MDI_Form.17.vb.</summary>
+Public Enum DemoOptionEnum
+    demooptionNone
+    demooptionA
+    demooptionFlipSiphon
+End Enum
+
+''' <summary>Used in Pump.14.vb.</summary>
+Public Enum ControlValueTypes
+    NoControl
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.frm.vb, GraphData_Form.12.vb, HeatExchanger_Form.7.vb and 2 more.</summary>
+Public Enum ComponentTypeEnum
+    DB_Compressor
+    DB_PumpCenTrifugal
+    ControlValve
+    cPresSpecCompID
+    HeatExchanger
+End Enum
+
+''' <summary>Used in Spray.9.vb.</summary>
+Public Enum ApplicationIDEnum
+    RENVEVIAModule
+    EpanetModule
+    SewerCADModule
+End Enum
+
+''' <summary>Used in ChangeUnits_Form.vb, ComponentData.8.vb, CurveFit_Form.30.vb and 10 more.</summary>
+Public Enum UnitTypeENUM
+    UNITS_Length
+    UNITS_Mass_RateLbm
+    UNITS_Volume_Rate
+    DiameterUnitType
+    DiameterSmallUnitType
+    PressureUnitType
+    PressureHeadUnitType
+    PressureHeadLowUnitType
+    TemperatureUnitType
+    FlowrateUnitType
+    UnitTypeLength
+    utThrmCond
+    utSpecHeat
+    utLiqDensity
+    unittypeTime
+    unittypePRESSURE
+    utTIME
+    iNONE
+    Pressure
+    ABSPressure
+    DPPressure
+    Manometric
+    NegPressure
+    WaterPressure
+    PercentOpen
+    Ratio
+    Counter
+    Speed
+    Temperature
+    unittypeLubricatnts
+    unittypeCivil
+    unittypePipeline
+    unittypeducting
+    unittypeslurry
+    unittypeCompressedAir
+    iDiameter
+    iDensity
+    iLength
+    iTemperature
+    iArea
+    unittypeTemperature
+End Enum
+
+''' <summary>Used in Pipe_Cls.27.vb.</summary>
+Public Enum sizingMethodEnum
+    ContinuousSizing
+    DiscreteSizing
+    SolverSizing
+    SingleSizing
+End Enum
+
+''' <summary>Used in SolutionProgress_Form.vb.</summary>
+Public Enum siMainIterPoint_Enum
+    All
+End Enum
+
+''' <summary>Used in ScenarioManager.4.vb.</summary>
+Public Enum pipeBasicTextData
+    pipeBasicTextCompName
+    pipeBasicTextCompNum
+    pipeBasicTextPipeSize
+    pipeBasicTextPipeSchedule
+End Enum
+
+''' <summary>Used in SolveMod.61.vb.</summary>
+Public Enum outputVarTypeEnum
+    JctOutputVarFlow
+    JctTankOutputVarTankElevationFt
+    JctOutputVarFlowIntoCheckValveFwdDirection
+End Enum
+
+''' <summary>Used in ReliefValve.2.vb.</summary>
+Public Enum lossdatatypeconstants
+    losscurveoption
+    losscurvefitoption
+End Enum
+
+''' <summary>Used in SolveMod.51.vb.</summary>
+Public Enum jControlIfExceededEnum
+    jExceed
+    jFall_Short
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum fgrTransientPage
+    fgrFirstTransientPage
+    fgrSecondTransientPage
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum fgrAbSolTrasient
+    fgrAbsoluteTime
+    fgrAbSingleEvent
+    fgrAbDualCyclicEvents
+    fgrAbDualSequentialEvents
+End Enum
+
+''' <summary>Used in GraphData_Form.7.vb.</summary>
+Public Enum eUnitsType
+    eTime
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eTransientSpecialConditionType
+    SCUndefined
+    SCNone
+    SCIgnoreTransient
+    SCInfinitePipe
+End Enum
+
+''' <summary>Used in Output_Mod.7.vb.</summary>
+Public Enum eTemperatureEnthalpyEnum
+    TEMP_ENTHALPY_NO_BALANCE
+    TEMP_ENTHALPY_RELATIVE
+    TEMP_ENTHALPY_RELATIVE_AND_ABS
+    TEMP_ENTHALPY_RELATIVE_AND_BALANCE
+End Enum
+
+''' <summary>Used in SCENARIO.4.vb.</summary>
+Public Enum eSolutionMode
+    Absolute
+    Gauge
+End Enum
+
+''' <summary>Used in Output_Mod.7.vb.</summary>
+Public Enum ePressureMethod
+    PRES_NO_BALANCE
+    PRES_RELATIVE
+    PRES_RELATIVE_AND_ABS
+    PRES_RELATIVE_AND_BALANCE
+End Enum
+
+''' <summary>Used in SolveMod.48.vb.</summary>
+Public Enum eJunctionLoss
+    Polynomial
+    Coefficient
+    VelocityConcentrationCorrelation
+    KPipeScheme
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum eHeatTransferModel
+    Algebraic
+End Enum
+
+''' <summary>Used in Output_Mod.7.vb.</summary>
+Public Enum eFlowMethod
+    FLOW_NO_BALANCE
+    FLOW_RELATIVE
+    FLOW_RELATIVE_AND_ABS
+    FLOW_RELATIVE_AND_BALANCE
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum eConvectionDataSource
+    From_Database_Calculated
+    User_Entered
+    From_Library
+End Enum
+
+''' <summary>Used in Output_Mod.7.vb.</summary>
+Public Enum eConcentrationEnum
+    CONC_NO_BALANCE
+    CONC_RELATIVE
+    CONC_RELATIVE_AND_ABS
+    CONC_RELATIVE_AND_BALANCE
+End Enum
+
+''' <summary>Used in SOLVMOD2.34.vb.</summary>
+Public Enum dataTypes
+    T_TANK_PRESSURE
+    T_TANK_TEMPERATURE
+End Enum
+
+''' <summary>Used in CheckValve.2.vb.</summary>
+Public Enum checkvaluedpEnum
+    constant
+    uservalue
+End Enum
+
+''' <summary>Used in SOLVMOD2.7.vb.</summary>
+Public Enum acceleration
+    accel_Gravity
+    accel_Rotational
+End Enum
+
+''' <summary>Used in Optimization_Mod.18.vb.</summary>
+Public Enum ValveEnum
+    FlowControlValve
+    BackPressure
+    PressureRegulator
+    PressureRelief
+End Enum
+
+''' <summary>Used in Units_Mod.8.vb.</summary>
+Public Enum UnitSystemConstants
+    USCUSTOMARY
+    NonMetric
+    SI
+End Enum
+
+''' <summary>Used in HeatExchanger.11.vb.</summary>
+Public Enum UOMConstants
+    ClockTime
+    Multi_condition
+End Enum
+
+''' <summary>Used in FileIO_Mod.2.vb.</summary>
+Public Enum TypeOfApp_Enum
+    Fathom
+    Aro
+    Impact
+    Triad
+End Enum
+
+''' <summary>Used in Pump.14.vb.</summary>
+Public Enum TransientModelTypes
+    Normal
+    TwoE
+    TwoE_TwoV
+End Enum
+
+''' <summary>Used in JunctionCommon.4.vb.</summary>
+Public Enum TransientInputTypeEnum
+    TransientInputTypeConstant
+    TransientInputTypeTimeVariant
+End Enum
+
+''' <summary>Used in ValveData.vb.</summary>
+Public Enum TransientEventCodes
+    MultiConditionCode
+End Enum
+
+''' <summary>Used in ComponentData.11.vb.</summary>
+Public Enum ToleranceCriteriaEnum
+    Absolute
+End Enum
+
+''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
+Public Enum SpecialJunctionEnum
+    METER_CV_no_flow
+    NORMAL_JUNCTION
+    JctIsReliefOpenedByUser
+End Enum
+
+''' <summary>Used in SOLVMOD2.28.vb.</summary>
+Public Enum SolverParameterEnum
+    SolverParameter_Velocity
+    SolverParameter_Pressure
+    SolverParameter_MassFlow
+    SolverParameter_Temperature
+End Enum
+
+''' <summary>Used in ScenarioManager.10.vb, Workspace_Mod.7.vb.</summary>
+Public Enum SaveStatusEnum
+    notSaving
+    preparingToSave
+    Writing
+End Enum
+
+''' <summary>Used in AFTAPI.2.vb, ComponentData.13.VB, Junction_Mod.4.vb and 5 more.</summary>
+Public Enum ReturnCode
+    Failure
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum RestraintEnum
+    rztRockGrout
+    rztRockFC
+    rztRockMat
+    rztBuriedWaveCheckConcrete
+End Enum
+
+''' <summary>Used in SolveMod.78.vb.</summary>
+Public Enum ReliefValveStateEnum
+    ReliefValveOperating
+    ReliefValveClosed
+End Enum
+
+''' <summary>Used in SolveMod.27.vb.</summary>
+Public Enum ReliefValveLossType
+    Consult_Factory
+    Enter_Kv
+End Enum
+
+''' <summary>Used in SOLVMOD2.26.vb.</summary>
+Public Enum PumpPropertiesTypeEnum
+    CDP_POLY_PERCENT
+    CDP_POLY_HEAD
+    RATIO_POLY
+    FAN_CURVE_FIT
+End Enum
+
+''' <summary>Used in Pump.22.vb.</summary>
+Public Enum PumpPowerTypeEnum
+    PowerTypeWHP
+    PowerTypeBHP
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum PumpOptimizeFlagEnum
+    eOPTFlagSized
+    eOPTFlagCostInSizing
+    eOPTFlagCostReportOnly
+End Enum
+
+''' <summary>Used in Pump.6.vb.</summary>
+Public Enum PumpCategories
+    PositiveDisplacement
+End Enum
+
+''' <summary>Used in AnalysisSetup_Form.3.vb.</summary>
+Public Enum PropCode
+    jun_PUMP
+    jun_FLOW
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum ProductCodeConstants
+    LargeIcon
+    MediumIcon
+    SmallIcon
+    XSmallIcon
+End Enum
+
+''' <summary>Used in ComponentData.2.vb, Pump.14.vb.</summary>
+Public Enum PressureTypes
+    Gauge_Pressure
+    Differential_Pressure
+    Absolute
+    Gauge
+End Enum
+
+''' <summary>Used in ChangeUnits_Form.vb, ComponentData.17.vb, CreateCvVsTime_Form.vb and 5 more.</summary>
+Public Enum PreferredUnits
+    SecDisplay
+End Enum
+
+''' <summary>Used in Bend_Form.4.vb.</summary>
+Public Enum PipeModelFromEnum
+    PipeModelPivotMainline
+    PipeModelPivotDiverging
+End Enum
+
+''' <summary>Used in Optimization_Mod.23.vb.</summary>
+Public Enum ParamRealFormat
+    LongInteger
+    RealDoublePrecision
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum PageLayoutVR
+    ShowPipePageVR
+    ShowNumberVR
+    ShowNameVR
+    ShowDataVR
+End Enum
+
+''' <summary>Used in GSCGoal.vb.</summary>
+Public Enum PROutputEnum
+    Pin
+    m
+    Qht
+    kv
+End Enum
+
+''' <summary>Used in SolveMod.67.vb.</summary>
+Public Enum OutputVariableEnum
+    outputvariableFLOW_JCT
+End Enum
+
+''' <summary>Used in RENVEVIAGraphFunctions.8.vb.</summary>
+Public Enum OutputParameterTypeEnum
+    PumpFlowI
+    PumpFlowM
+    head
+    Pressure
+End Enum
+
+''' <summary>Used in SolveMod.17.vb.</summary>
+Public Enum OutputParamEnum
+    PropPUMPDONOTHINGFLAG
+    oparamSTRUHEAD
+    PropDIAMETER
+    PropAREA
+End Enum
+
+''' <summary>Used in Junction_Mod.2.vb, Orifice_Form.6.vb, Tank.8.vb.</summary>
+Public Enum OptimizeType
+    kInLPP
+    OptNone
+    OptCostReportOnly
+    OptAndCostReport
+End Enum
+
+''' <summary>Used in SolutionProgress_Form.vb.</summary>
+Public Enum OptimizeLevelStyle
+    OptNone
+End Enum
+
+''' <summary>Used in CheckValve.3.vb.</summary>
+Public Enum OptimizationType
+    optNotSet
+    optCustomCurve
+    optCurveFit
+    optNone
+End Enum
+
+''' <summary>Used in Dialog_Mod.2.vb.</summary>
+Public Enum ModelYesNoCancelEnum
+    modelNo
+    modelYes
+End Enum
+
+''' <summary>Used in TransientOutputFile_Cls.vb.</summary>
+Public Enum ModFlowType
+    diCFS
+End Enum
+
+''' <summary>Used in CheckValveForceBalance_Form.4.vb.</summary>
+Public Enum LossTypeFlags
+    Upstream_CV
+    Upstream_KV
+End Enum
+
+''' <summary>Used in ControlValve.4.vb.</summary>
+Public Enum LossOpt
+    None
+    Kfac
+    CvKv
+    Kv
+End Enum
+
+''' <summary>Used in CheckValveForceBalance_Form.2.vb.</summary>
+Public Enum LOSS_CHOICE
+    K
+    KP
+End Enum
+
+''' <summary>Used in Optimization_Mod.7.vb.</summary>
+Public Enum JunctionSpecStatusEnum
+    SpecialConditionNoSpecial
+    SpecialConditionNoInflow
+End Enum
+
+''' <summary>Used in ModelData_Mod.7.vb.</summary>
+Public Enum JuncObj
+    CJE_AreaChange
+    CJE_Elbow
+    CJE_CheckValve
+    CJE_ControlValve
+End Enum
+
+''' <summary>Used in SOLVE.Mod.vb.</summary>
+Public Enum JctModelStatus
+    jctMdlStsSourceFlow
+    jctMdlStsSingleSupply
+    jctMdlStsSingleDemand
+    jctMdlStsTank
+End Enum
+
+''' <summary>Used in Pipe_Form.4.vb.</summary>
+Public Enum InsulationTypeIndex
+    Insulated
+    CasedBuried
+End Enum
+
+''' <summary>Used in TeeWye_Form.4.vb.</summary>
+Public Enum HighligtState
+    [On]
+End Enum
+
+''' <summary>Used in Pipe_Form.5.vb.</summary>
+Public Enum HeatTransferModelEnum
+    heatTransferBuriedPipe
+End Enum
+
+''' <summary>Used in Output_Mod.3.vb, SOLVMOD2.28.vb.</summary>
+Public Enum GammaSourceEnum
+    AutomaticCalc
+    Gamma_UserSpecified
+End Enum
+
+''' <summary>Used in SOLVMOD2.2.vb, SOLVMOD2.4.vb.</summary>
+Public Enum GammaAccuracyEnum
+    FastGamma
+    Constant
+End Enum
+
+''' <summary>Used in SolveMod.87.vb.</summary>
+Public Enum GSCGenericPhysObjTypeEnum
+    gscGPOPipe
+    gscGPOJunction
+    gscGPOSurgeTank
+End Enum
+
+''' <summary>Used in JunctionCommon.3.vb.</summary>
+Public Enum GEGridComboListEnum
+    geJctCostDBGridComboList
+End Enum
+
+''' <summary>Used in ComponentData.2.vb.</summary>
+Public Enum FlowTypes
+    Std
+    Act
+    Mass
+    None
+End Enum
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Public Enum FailureAction
+    OpenFully
+    Close
+End Enum
+
+''' <summary>Used in DBManager_Form.5.vb.</summary>
+Public Enum EngDBSourceIndicesEnum
+    esiCurrentModel
+    esiNone
+    esiBrowseOther
+End Enum
+
+''' <summary>Used in GSCGoal.vb.</summary>
+Public Enum Databases
+    DynamicGasMixing
+    [Default]
+End Enum
+
+''' <summary>Used in Fluid_Mod.vb, Insulation.vb.</summary>
+Public Enum DatabaseEnum
+    InsulationIndex
+    InsulSectionIndex
+    DatabaseChempak
+    DatabaseREFPROP
+End Enum
+
+''' <summary>Used in DBCustom_Mod.3.vb, SolveMod_InitialGuess.vb.</summary>
+Public Enum DBSourceEnum
+    RefProp
+    PPDS
+    edUserEditableDatabase
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum CtrlValveType
+    typeCtrlValveFCV
+    typeCtrlValvePDCV
+    typeCtrlValvePRV
+    typeCtrlValvePSV
+End Enum
+
+''' <summary>Used in SolveMod.50.vb.</summary>
+Public Enum ConvProp
+    RefPressure
+    RefPercent
+    RefOrBoth
+    RefAndBoth
+End Enum
+
+''' <summary>Used in Optimization_Mod.7.vb.</summary>
+Public Enum ControlValveConstraintType
+    CvMax
+    CvMin
+    OpMax
+    OpMin
+End Enum
+
+''' <summary>Used in Workspace_Mod.11.vb.</summary>
+Public Enum ConnectionEnum
+    Access
+    SQLServer
+    JSON
+    JSON_API
+End Enum
+
+''' <summary>Used in Workspace_Mod.vb.</summary>
+Public Enum ColorCodeByPipeGroup
+    CodeOff
+    CodeAll
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum ChempakTempUnits
+    tempR = 7
+    tempF = 7
+    tempC = 7
+    tempK = 7
+End Enum
+
+''' <summary>Used in MDI_Form.14.vb.</summary>
+Public Enum BookmarkType
+    JUNCTION
+    PIPELINE
+End Enum
+
+''' <summary>Used in Pump.6.vb.</summary>
+Public Enum AppTypes
+    Surges
+    SurgeLite
+End Enum
+
+''' <summary>Used in Output_Form.3.vb.</summary>
+Public Enum AppNumberEnum
+    appexpFan
+End Enum
+
+''' <summary>Used in AFTAPI.vb, AS_Fluid_GasUC.3.vb, GlobalDeclarations.vb and 7 more.</summary>
+Public Enum AppNumber
+    CSM4COMP
+    GTMAS4
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.2.vb, Optimization_Mod.18.vb, Pump.17.vb and 2 more.</summary>
+Public Enum controlTypeEnum
+    IfAbove
+    IfBelow
+    Always
+    ctCONTROL_SPEED
+    ctCONTROL_DISCHARGE_HEAD
+    ctCONTROL_FLOW
+    ctNONE
+    ctCONTROL_MASS_FLOW
+    ctCONTROL_DISCHARGE_PRESS
+    ctCONTROL_SUCTION_PRESS
+    TYPE_CURVE_PAIR
+    FlowControl
+    CentrifugalFlowControl
+    ControlCurve
+    PressureRatio
+    FlowControlRegulatorOpening
+    FlowControlRegulatorNumberOfTurns
+    CompressorControlSpeed
+End Enum
+
+''' <summary>Used in Output_Mod.2.vb, SOLVMOD2.2.vb, SOLVMOD2.28.vb and 4 more.</summary>
+Public Enum DataBaseSourceEnum
+    dbsourceARROW
+    dbSourceAFT
+    DBSourceASME97
+    DBSourceCSLREFPROP
+    EngineeringEquationSolver
+    ChempakLibrary
+    RefpropLibrary
+    ASME
+    DatabaseSourceChempak
+    DatabaseSourceFlo
+    RefProp
+    FromREFPROP
+    FromNIST
+    Custom_DataTables_XLSX
+    Custom_DataTables
+    CHEMPACK
+    NISTRefProp
+    datasourceProject
+    datasourceSIM
+    datasourceXML
+    Chempak
+    RawDataSet
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.3.vb, Pipe_Cls.2.vb, SizingSummary_Form.5.vb.</summary>
+Public Enum optimizeEnum
+    optimizeOff
+    OptimizeCost
+    OptimizeBoth
+    PipeDifferentLengthsEndsConstantSameMatChapSize
+    PipeDifferentChapMatSizeBasedOnPipeLink
+    optimizeREQUIRED
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum zViscosityModel
+    viscosityNewtonian
+    viscosityNonNewtonianPowerLaw
+    viscosityNonNewtonianBingham
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum zImpellerVariationTypeEnum
+    ImpellerVariationRotationalSpeed
+    ImpellerVariationRatio
+    ImpellerVariationSize
+End Enum
+
+''' <summary>Used in SolveMod.78.vb.</summary>
+Public Enum variableSpeedpumpTypeEnum
+    HeadRisePump
+    PressureRisePump
+    ParallelDifferentialPump
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum valuestateEnum
+    valuestateConstant
+    valuestateByDiafeet
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum transientOutputTypeEnum
+    transientOutputType_All
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum thermalInsulationTypeEnum
+    thermalinsulType_None
+    thermalinsulType_External
+    thermalinsulType_Internal
+End Enum
+
+''' <summary>Used in Scenario.8.vb.</summary>
+Public Enum tcpChecklist
+    unlTransFlows
+    transChecklist
+    hydChecklist
+End Enum
+
+''' <summary>Used in Pump_Form.9.vb.</summary>
+Public Enum slurryderateImpellerLinkEnum
+    slurryderateLinkToPumpCurve
+    slurryderateSpecify
+End Enum
+
+''' <summary>Used in EPANetFile.3.vb.</summary>
+Public Enum pipeFrictionType
+    AbsoluteSetting = 0
+    HazenSetting = 3
+End Enum
+
+''' <summary>Used in Optimization_Mod.4.vb.</summary>
+Public Enum optobjOptimizeLevelEnum
+    optdegreesOptimizeDB
+End Enum
+
+''' <summary>Used in Valve_Form.15.vb.</summary>
+Public Enum optimumEnum
+    optNotAnOption
+    optCostReportOnly
+    optEverything
+End Enum
+
+''' <summary>Used in DBCreate.frm.vb.</summary>
+Public Enum optCostRefersToTypeEnum
+    optCostRefersToPipe
+    optCostRefersToJct
+    optCostRefersToAddLoss
+End Enum
+
+''' <summary>Used in Workspace_Mod.15.vb.</summary>
+Public Enum objJctTypeEnum
+    PUMP
+End Enum
+
+''' <summary>Used in SolveMod.51.vb.</summary>
+Public Enum jValveTypeEnum
+    jValveTypePSV
+    jValveTypeSRV
+    jValveTypeVacuumBreaker
+End Enum
+
+''' <summary>Used in JunctionCommon.2.vb.</summary>
+Public Enum geEnumGridComboListChange
+    geChangeAll
+    geChangeSelection
+    geSelectionPumpsOnly
+End Enum
+
+''' <summary>Used in HeatExchanger.9.vb.</summary>
+Public Enum flowEnum
+    Mass
+    StdVol
+    MolarFlow
+End Enum
+
+''' <summary>Used in ReliefValve_Form.16.vb.</summary>
+Public Enum enuVRProfile
+    Custom
+    Back
+End Enum
+
+''' <summary>Used in Optimization_Mod.20.vb.</summary>
+Public Enum eVisibleName
+    eCost
+End Enum
+
+''' <summary>Used in Valve_Form.11.vb.</summary>
+Public Enum eSourcePctDependentValues
+    Absolute
+    Relative
+    OpenPct
+End Enum
+
+''' <summary>Used in SolveMod.48.vb.</summary>
+Public Enum ePressureOption
+    NONE
+    PressureDrop
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb, TransientEventSimple.vb.</summary>
+Public Enum eParameter
+    Conductivity
+    LengthSmall
+    HeatTransferCoeff
+End Enum
+
+''' <summary>Used in CheckValve_Form.7.vb.</summary>
+Public Enum eOptimizeFlag
+    None
+    CostOnly
+    CostAndReduced
+End Enum
+
+''' <summary>Used in Scenario.15.vb.</summary>
+Public Enum eObjType
+    pType
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.vb.</summary>
+Public Enum eJctSpecialCondition
+    _SCPumpSpecialCondition_Active
+    _SCPumpSpecialCondition_AtFlowEndOfCurve
+    _SCControlValveSpecialCondition_AtSetting
+End Enum
+
+''' <summary>Used in ModelData_Mod.6.vb.</summary>
+Public Enum eGSCVarObject
+    ePipe
+End Enum
+
+''' <summary>Used in Dialog_Mod_CB11.vb.</summary>
+Public Enum eDemoType
+    eDemo_Model
+    eDemo_Sample
+    eDemo_None
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eCtrlIfExceededType
+    eCIENone
+    eCIEAbove
+    eCIEBelow
+End Enum
+
+''' <summary>Used in Valve.9.vb.</summary>
+Public Enum dataNameEnum
+    Cv
+    Area
+    XT
+End Enum
+
+''' <summary>Used in Bend_Form.5.vb.</summary>
+Public Enum darby3KLossTypeEnum
+    darby3KUser_Ktot
+End Enum
+
+''' <summary>Used in CheckValve.vb.</summary>
+Public Enum checkSpecCondEnum
+    udefSpecCondNoneEnum
+    udefSpecCondFailedClosedEnum
+    udefSpecCondFailedOpenEnum
+End Enum
+
+''' <summary>Used in CommonFiles.vb.</summary>
+Public Enum VersionNumEnum
+    FullVersionNoLetter
+    FullVersion
+    RepairLetterOnly
+End Enum
+
+''' <summary>Used in SolveMod.8.vb.</summary>
+Public Enum ValvesumEnum
+    valvesumCV
+    valvesumReqCapacity
+    valvesumCStar
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum ValveKTypes
+    typevalveCV
+    typeValveKv
+    typevalveCalcKFromCDA
+End Enum
+
+''' <summary>Used in SOLVMOD2.27.vb.</summary>
+Public Enum UnitsMassMoleFractionsEnum
+    langMoleFraction
+    langMassFraction
+End Enum
+
+''' <summary>Used in Output_Mod.3.vb.</summary>
+Public Enum UnitsEnumConstants
+    unitsPressure = 6
+    unitsTemperature = 7
+End Enum
+
+''' <summary>Used in Tank.8.vb.</summary>
+Public Enum TankKnownParameters
+    kLiquidLevelAndSurfacePressure
+    kSurfacePressureToBeCalculated
+    kLiquidLevelToBeCalculated
+End Enum
+
+''' <summary>Used in SOLVMOD2.7.vb.</summary>
+Public Enum SystemGasPropertyAccessEnum
+    stm
+    refprop
+    chempak
+End Enum
+
+''' <summary>Used in SolveMod.35.vb.</summary>
+Public Enum StatusClosedEnum
+    UseFlow
+    ClosedByScenario
+    ClosedByJunction
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum StagnationTypeEnum
+    Stagnation
+End Enum
+
+''' <summary>Used in PumpSuggestForm.3.vb.</summary>
+Public Enum SpecialOutEnum
+    SpecialOutNPSH
+    SpecialOutBEP
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum SpecialConditionValue
+    NoSpecialCondition
+    ClosedSpecified
+    FailedOpenSpecified
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.10.vb.</summary>
+Public Enum SpecWinOptimize
+    DoNotOptimize
+    CostReportOnly
+    AutomatedSize
+End Enum
+
+''' <summary>Used in Workspace_Mod.9.vb.</summary>
+Public Enum SolverValveVars
+    ValveClosed
+    ValveLocked
+End Enum
+
+''' <summary>Used in Optimization_Mod.20.vb.</summary>
+Public Enum SolvePhaseEnum
+    Undefined
+    PenaltySolve
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.14.vb.</summary>
+Public Enum SolutionMethodOptions
+    SolutionMethodMethodOfBoundedIncrement
+    SolutionMethodMethodOfCharacteristics
+    SolutionMethodRectangularGrid
+End Enum
+
+''' <summary>Used in Junction_Mod.2.vb.</summary>
+Public Enum SlurrydiaFlowEnum
+    SlurrydiaFlowSlurry
+    SlurrydiaFlowSolid
+    SlurrydiaFlowLiquid
+End Enum
+
+''' <summary>Used in Pump.22.vb.</summary>
+Public Enum SlurryDerateMethodEnumB
+    SlurryDerateMethodCompressImpeller
+End Enum
+
+''' <summary>Used in Junction_Mod.8.vb.</summary>
+Public Enum ShowNumberEnums
+    shownumNone
+    shownumNumOn
+    shownumNameOn
+End Enum
+
+''' <summary>Used in Scenario.15.vb.</summary>
+Public Enum SaveState
+    SaveInProgress
+    SaveRequested
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.15.vb.</summary>
+Public Enum SOLUTION_METHODS
+    RENVEVIA_CLASSIC
+    RENVEVIA_ONCE_THROUGH
+    RENVEVIA_FULLY_IMPLICIT
+End Enum
+
+''' <summary>Used in SolveMod.92.vb.</summary>
+Public Enum RoughnessCorrelationEnum
+    PlasticPipeData
+    App_XVII_NoRoughnessData
+    Abs_Roughness_none
+End Enum
+
+''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+Public Enum ReliefValveTypeConstants
+    Internal
+    [Exit]
+    InlineExit
+End Enum
+
+''' <summary>Used in PumpSuggestForm.5.vb.</summary>
+Public Enum PumpContributedEnum
+    SuggestPump
+    PumpInUnits
+End Enum
+
+''' <summary>Used in Pump.14.vb.</summary>
+Public Enum PumpCategoryTypes
+    Coupled
+    PATSystem
+    Not_Assigned
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+Public Enum PressureJctEvents
+    JctFirstEvent
+    JctSecondEvent
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+Public Enum PressJctDepValuesEnum
+    PressJctAbsoluteValues
+    PressJctCustomIntervalValues
+End Enum
+
+''' <summary>Used in ComponentData.8.vb.</summary>
+Public Enum PositiveDisplacementFlowrateTypeEnum
+    FromSpeed
+    FromSpeedAndPreset
+End Enum
+
+''' <summary>Used in Branch_Form.5.vb.</summary>
+Public Enum PipeOptFlagEnum
+    usNoSzCstRpt
+    usOnlyCstRpt
+    usSzAndCstRpt
+End Enum
+
+''' <summary>Used in Start_Form.vb.</summary>
+Public Enum PhysicalPropertiesEnum
+    paramGroupPressure
+    paramGroupTemperature
+    paramGroupCost
+End Enum
+
+''' <summary>Used in Pipe_Form.9.vb.</summary>
+Public Enum ParameterSpecifier
+    Length
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum ParameterConstants
+    InitialTankLevel
+    InitialTankPressure
+    AllParameters
+End Enum
+
+''' <summary>Used in GraphData_Form.27.vb.</summary>
+Public Enum PORAORTypeEnum
+    PORAORperff50
+    PORAORperff75
+    PORAORBoth
+End Enum
+
+''' <summary>Used in Output_Mod.5.vb.</summary>
+Public Enum OutputStatus
+    noDisplay
+    ForcedDisplay
+End Enum
+
+''' <summary>Used in Start_Form.vb.</summary>
+Public Enum OutputPipeParamEnum
+    pipeID_number
+    pipeParam_Name
+    pipeParam_LinearKFactor
+End Enum
+
+''' <summary>Used in Start_Form.vb.</summary>
+Public Enum OutputJctParamEnum
+    juncParam_UniqueID
+    juncParam_Number
+    juncParam_Component_Type
+End Enum
+
+''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+Public Enum OptimizeOptionEnum
+    DoNotOptimize
+    IncludeCostOnly
+    DesignAndCost
+End Enum
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Public Enum OptimizeFlags
+    NoOptimization
+    OptimizeReportOnly
+    IncludeInOptimize
+End Enum
+
+''' <summary>Used in Optimization_Mod.22.vb.</summary>
+Public Enum OptimizationMethodEnumeration
+    GLOBAL_GA
+    GLOBAL_CPSO
+    GLOBAL_CGA
+End Enum
+
+''' <summary>Used in Venturi_Form.3.vb.</summary>
+Public Enum OptimizationEnum
+    OptimizeNone
+    OptimizeCost
+    OptimizeAll
+End Enum
+
+''' <summary>Used in GlobalEdit_Pipe_Form.5.vb, SolveMod.47.vb, TransientOutputFile.8.vb.</summary>
+Public Enum ObjectTypeEnum
+    PipeType
+    ObjTypeTank
+    otJctPump
+End Enum
+
+''' <summary>Used in Units_Mod.vb.</summary>
+Public Enum ObjectStatusEnum
+    statusActive
+End Enum
+
+''' <summary>Used in JunctionCommon.10.vb, JunctionCommon.5.vb, ModelData_Mod.6.vb and 2 more.</summary>
+Public Enum NumberAndName
+    Number_Only
+    Name_Only
+    Display_Both
+End Enum
+
+''' <summary>Used in DesignAlertMgr_Form.4.vb.</summary>
+Public Enum MsgErrType
+    MsgError
+End Enum
+
+''' <summary>Used in Valve_Form.17.vb.</summary>
+Public Enum LossMethodType
+    LossMethodType_3K_user
+End Enum
+
+''' <summary>Used in Optimization_Mod.18.vb.</summary>
+Public Enum LayerType
+    insulation_
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.3.vb, Junction_Mod.9.vb.</summary>
+Public Enum JunctionTypesEnum
+    jcttyp_Valve
+    jcHeatExchanger
+End Enum
+
+''' <summary>Used in SolveMod.27.vb.</summary>
+Public Enum JunctionReliefValveType
+    jctPilotActuatedReliefValve
+    jctDirectActingReliefValve
+End Enum
+
+''' <summary>Used in SolveMod.67.vb.</summary>
+Public Enum JunctionFlowTypeEnum
+    Mass
+    Volume
+End Enum
+
+''' <summary>Used in SOLVMOD2.31.vb.</summary>
+Public Enum JctreliefvalveEnum
+    outletopenreliefvalve
+    outletvalvevalve
+End Enum
+
+''' <summary>Used in Bend_Form.4.vb.</summary>
+Public Enum JctmodelSpecsCompute
+    JctModelSpecsIgnore
+    JctModelOptimizeReport
+    JctModelOptimizeSolutionMode
+End Enum
+
+''' <summary>Used in Output_Mod.5.vb, SelectSpecial_Form.vb.</summary>
+Public Enum JctOutputParamID
+    Volume
+    IncompVolume
+    CumulativeCondensate
+End Enum
+
+''' <summary>Used in SOLVMOD2.4.vb.</summary>
+Public Enum JctModel
+    Branch_90Deg
+    Stub
+    Tfitting
+End Enum
+
+''' <summary>Used in SOLVMOD2.34.vb.</summary>
+Public Enum JctDeclarations
+    TankJunc
+End Enum
+
+''' <summary>Used in ControlValve.2.vb.</summary>
+Public Enum JCTSPCDEF
+    jscClosed
+    jscFullyOpen
+    jscAlwaysControl
+End Enum
+
+''' <summary>Used in Pipe_Form.11.vb, Pipe_Form.20.vb.</summary>
+Public Enum InterfaceLocationType
+    Quality
+    Length
+    Volume
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum InsulationLayerLocation
+    FirstLayerIsInternal
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum IncludeInCostConstants
+    DoNotInclude
+    IncludeInTotalCost
+    CostReportOnly
+End Enum
+
+''' <summary>Used in ComponentData.8.vb.</summary>
+Public Enum HTResistanceIndexEnum
+    idxGround
+    idxInnerPipe
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum GeneralCurveFitType
+    Equation
+End Enum
+
+''' <summary>Used in CheckValve_Form.7.vb, DBManage_Material_Form.5.vb.</summary>
+Public Enum FormTypeEnum
+    eForm_CheckValve
+    FORM_CXTC
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
+Public Enum FluidIndexType
+    IndividualFluid
+    MixtureFluid
+    MixtureFraction
+End Enum
+
+''' <summary>Used in Pipe_Form.5.vb.</summary>
+Public Enum FlowParameterTypes
+    MassFlowRate
+    VolumetricFlowRate
+    Velocity
+End Enum
+
+''' <summary>Used in SolveMod.81.vb.</summary>
+Public Enum DummyCompSolutionStatusFlag
+    HasSolution
+    SolutionClosedClosedPressureControl
+    SolutionCloseCheckValve
+End Enum
+
+''' <summary>Used in AS_SolutionMethodUC.2.vb.</summary>
+Public Enum DialogType
+    YesNo
+End Enum
+
+''' <summary>Used in CommonNumbers.vb.</summary>
+Public Enum DecAlignEnum
+    decFormat
+    decInteger
+End Enum
+
+''' <summary>Used in ReliefValve_Cls.vb.</summary>
+Public Enum CurveSpCondEnum
+    CurveSpCondClosed
+    CurveSpCondOpen
+End Enum
+
+''' <summary>Used in Valve.vb.</summary>
+Public Enum CurveFitmodeEnum
+    CurveFitConstantsMode
+    CurveFitError
+    CurveFitCurve
+End Enum
+
+''' <summary>Used in SOLVMOD2.24.vb.</summary>
+Public Enum CurveFitEquationType
+    Eml_Eqn
+    LogLog
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.11.vb.</summary>
+Public Enum CtrlObjectType
+    ControlHydPUMPTYPE
+    ControlHydFCV
+    ControlHydTANK
+End Enum
+
+''' <summary>Used in MDI_Form.6.vb.</summary>
+Public Enum CostlevelEnum
+    CostNoCost
+    CostCostAnsPumpEnergy
+End Enum
+
+''' <summary>Used in Pipe_Form.4.vb.</summary>
+Public Enum CopyType
+    CopyEverythingNoSizes
+    CopySomethingElseNameID
+End Enum
+
+''' <summary>Used in TransferPipeLayout_Form.9.vb.</summary>
+Public Enum ControlValveTypesEnum
+    FlowControlValve
+    PressureSustainingValve
+    PressureReducingValve
+End Enum
+
+''' <summary>Used in ControlValve.3.vb, ControlValve.4.vb, ControlValve.7.vb and 17 more.</summary>
+Public Enum ControlType
+    Head
+    Pressure
+    PressureDrop
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum CheckFailCondition
+    FailAtClosed
+    FailAtOpen
+    FailAtScheduled
+End Enum
+
+''' <summary>Used in CheckValve.3.vb, CheckValve.7.vb, CheckValve.vb and 10 more.</summary>
+Public Enum losstypeEnum
+    UserSpecLoss
+    HeadLoss
+    udefConstantLossEnum
+    udefKvEquationEnum
+    udefConstantKEnum
+    udefCurveFitFofThetaEnum
+    udefCurveFitFofXposnEnum
+    hlkCdA
+    xTcurve
+    LossValue
+    LossCoeff
+    MassFlowRate
+    HeatExchLossCoeffRatedFlowCols
+    HeatExchLossCoeffVsFlow
+    ZeroLoss
+    ROWELink
+    lossCoefficient
+    lossFanno
+    lossCrane
+    FannoFlowGivenCd
+    UserGiven
+    intDetailed
+    intSimple
+    losstypeCV_OR_KV
+    losstypeNUMBER_OF_VELOCITY_HEADS
+    losstypeCV_POINTS_FROM_TABLE
+    losstypeKV_POINTS_FROM_TABLE
+    lossCv
+    lossK
+    lossKv
+    LossValueCv
+    LossValueXt
+    LossValueKv
+    LossValueCvXt
+    LossValueK
+    LossValueF
+    lossKLUnits
+    lossCvUnits
+    lossKvUnits
+    lossCdA
+    lossEnumCd
+    lossEnumCdInlineClose
+    lossEnumKConstantUser
+    lossEnumKConstantCalc
+    lossEnumResistanceCurve
+    lsValveCurve
+    lsCdA
+    lsValveOpenSpec
+    lsDimRatio
+End Enum
+
+''' <summary>Used in ControlValve.vb, JunctionCommon.4.vb, Valve_Cls.vb.</summary>
+Public Enum ValveLossTypeEnum
+    ValveLossCV
+    ValveLossK
+    valveLossTypeCv
+    valveLossTypeKv
+    valveLossTypeEquivLength
+    valveLossTypeCvCurveFit
+    valveLossTypeSystemHead
+    LossTypeBaseAreaRatio
+End Enum
+
+''' <summary>Used in SOLVMOD2.28.vb, SOLVMOD2.7.vb.</summary>
+Public Enum ChempakPropertyEnum
+    ChempakGasConstantPT
+    CPPropertyCp
+    CPPropertyZ
+    CPPropertyGamma
+    CPPropertyViscosity
+    CPPropertyConductivity
+    CPPropertyDensity
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum transientSpecialConditionEnum
+    condInputHGLAndResistance
+End Enum
+
+''' <summary>Used in SolutionProgress_Form.vb.</summary>
+Public Enum temperatureEnthalpyTypeEnum
+    TEMPENTH_ABSOL
+    TEMPENTH_RELATIVE
+End Enum
+
+''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+Public Enum specwinFieldEnum
+    None
+End Enum
+
+''' <summary>Used in Pipe_Cls.5.vb.</summary>
+Public Enum sopSTATUSEnum
+    sopSTATUSNone
+    sopSTATUSClosed
+End Enum
+
+''' <summary>Used in ChangeUnits_Form.vb.</summary>
+Public Enum solutionstatusType
+    solutionGood
+End Enum
+
+''' <summary>Used in ScenarioManager.4.vb.</summary>
+Public Enum scenarioWSLabelStyle
+    scenarioWSLabelStyleCompName
+    scenarioWSLabelStyleCompNum
+End Enum
+
+''' <summary>Used in Pump_Form.14.vb.</summary>
+Public Enum pudCustomDisplayUnitTypeEnum
+    pudCustomRateOfFlow
+    pudCustomMassFlowRate
+End Enum
+
+''' <summary>Used in Pipe_Cls.9.vb, RefProp.vb.</summary>
+Public Enum propEnum
+    VariableProps_All
+    VariableProps_VISCOSITY
+End Enum
+
+''' <summary>Used in TransientOutputFile.5.vb.</summary>
+Public Enum projectFluidEnum
+    projectFluidRP
+    projectFluidCP
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum pipeConductivityIntEnum
+    UserSpecified
+End Enum
+
+''' <summary>Used in Pump_Form.18.vb.</summary>
+Public Enum pdUnitTypeEnum
+    tpmUnitTypeMassFlow
+    tpmUnitTypeVolumetric
+End Enum
+
+''' <summary>Used in SolveMod.51.vb.</summary>
+Public Enum orificeRemoteLocationEnum
+    DOWNSTREAM
+End Enum
+
+''' <summary>Used in Optimization_Mod.19.vb.</summary>
+Public Enum optoptlevelEnum
+    OptItemNoOptimize
+    OptItemPostAnalysis
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum optTurbulentConvectionEnum
+    pipeTurbulentDittusBoelter
+    pipeTurbulentGnielinski
+End Enum
+
+''' <summary>Used in Optimization_Mod.19.vb.</summary>
+Public Enum optEnergyCostSourceEnum
+    EnergyCostSourceSpecified
+    EnergyCostSourceDB
+End Enum
+
+''' <summary>Used in SOLVMOD2.4.vb, WorkspaceLayers_DisplayText_ObjSelections_UC.vb.</summary>
+Public Enum ObjTypes
+    objtypePipe
+    objtypeJct
+    Branch
+    BranchPump
+End Enum
+
+''' <summary>Used in Valve_Cls.vb.</summary>
+Public Enum normalJctSpecialConditionEnum
+    OpenValve
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum nomResistanceEnum
+    nomRes_linear
+    nomRes_radial
+End Enum
+
+''' <summary>Used in AssignedFlow.vb.</summary>
+Public Enum nodeTypes
+    nodeFlowKnown
+End Enum
+
+''' <summary>Used in ModelData_Mod.3.vb.</summary>
+Public Enum nodeTypeEnum
+    nttJunction
+    nttPipe
+End Enum
+
+''' <summary>Used in SolveMod.66.vb.</summary>
+Public Enum multiscenOutputToggleEnum
+    multiscenoutputtoggleRows
+End Enum
+
+''' <summary>Used in ModelData_Mod.3.vb.</summary>
+Public Enum jctDataTypeEnum
+    jdtData
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum hydproperties
+    BinghamPlastic
+    herschelbulkley
+End Enum
+
+''' <summary>Used in SOLVMOD2.2.vb.</summary>
+Public Enum flagDirectionEnum
+    flagDirection1
+    flagDirection2
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum fgrPipeJunctionRow
+    fgrFirstDataRow
+    fgrFixedRow
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum fgrPctTransientType
+    fgrAbsoluteTransient
+    fgrRelativeTransient
+End Enum
+
+''' <summary>Used in SOLVMOD2.26.vb.</summary>
+Public Enum enumGammaAccuracy
+    GAMMA_QUICK
+End Enum
+
+''' <summary>Used in Pump_Form.9.vb.</summary>
+Public Enum effDeratingTypeEnum
+    effDeratingEffSameAsHead
+    effDeratingUserSpecified
+End Enum
+
+''' <summary>Used in OptionsUnitItems_UC.vb.</summary>
+Public Enum eUnitSource
+    compiledUnit
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum ePopup
+    fgrPressurePipeCell
+    fgrPopupOpen
+End Enum
+
+''' <summary>Used in Pipe_Cls.12.vb.</summary>
+Public Enum ePipeDataType
+    PIPE_LEVELS
+    PIPE_FLANGE_NOMS
+End Enum
+
+''' <summary>Used in SOLVMOD2.27.vb.</summary>
+Public Enum eJctSidePtrs
+    Upstream
+    Downstream
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.4.vb.</summary>
+Public Enum eFlowType
+    MassFlow
+End Enum
+
+''' <summary>Used in Dialog_Mod.vb.</summary>
+Public Enum eDBSheetFields
+    eJctType
+    eNumCustomDBSheets
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum eComponent
+    Pump
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.vb.</summary>
+Public Enum eClosedVlvTypeEnum
+    _ClosedUserSpecified
+    _ClosedNeverFail
+End Enum
+
+''' <summary>Used in Optimization_Mod.19.vb.</summary>
+Public Enum costdbRefersToEnum
+    RefersToSystem
+    RefersToJunction
+End Enum
+
+''' <summary>Used in SolutionProgress_Form.vb.</summary>
+Public Enum concentrationTypeEnum
+    CONCENTRATION_ABSOL
+    CONCENTRATION_RELATIVE
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum complevelEnum
+    complevelModerate
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum checkvalveOpenClosedEnum
+    checkvalveClosed
+    checkvalveOpen
+End Enum
+
+''' <summary>Used in Pipe_Mod.vb.</summary>
+Public Enum addlosscatnameTypeEnum
+    addlosscatname_Normal
+End Enum
+
+''' <summary>Used in SolveMod.21.vb.</summary>
+Public Enum _DisplayUnitTypeEnum
+    Time
+End Enum
+
+''' <summary>Used in Output_Mod.3.vb.</summary>
+Public Enum WindowTypeEnum
+    etvOutputEnum
+    etvModelDataEnum
+End Enum
+
+''' <summary>Used in Pump_Form.6.vb.</summary>
+Public Enum VariablePropertyEnum
+    VariableProperty_None
+    VariableProperty_FluidCurve
+End Enum
+
+''' <summary>Used in ComponentData.13.VB, ComponentData.14.vb, Pump_Form.18.vb.</summary>
+Public Enum VariableProperties
+    tpgVariablePropertyDensity
+End Enum
+
+''' <summary>Used in ReliefValve.12.vb.</summary>
+Public Enum ValveOpeningCs
+    ValveOpening_Lift
+    ValveOpening_User
+End Enum
+
+''' <summary>Used in Scenario.vb.</summary>
+Public Enum ValveLossEnum
+    Loss_by_Add_Loss
+    Loss_by_Coeff
+End Enum
+
+''' <summary>Used in Graphics.6.vb.</summary>
+Public Enum VRSourceEnum
+    paramSourceJctParams
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.3.vb, CurveFit_Form.23.vb, GSCVariable.vb and 1 more.</summary>
+Public Enum UnitFamilyIndex
+    Pressure
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum TransientEvents
+    MultiConditionEvent
+End Enum
+
+''' <summary>Used in ValveData.vb.</summary>
+Public Enum TransientEventOperator
+    OperatorNone
+End Enum
+
+''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+Public Enum TransientDataConstants
+    valveopen
+    valveclosed
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum TransientConditionConstants
+    None
+    Ignore
+End Enum
+
+''' <summary>Used in CommonControls.6.vb.</summary>
+Public Enum TextStyleSettings
+    flexTextFlat
+    flexTextInsetLight
+End Enum
+
+''' <summary>Used in HeatExchanger_Calc.vb.</summary>
+Public Enum TemperatureUnitsEnum
+    Deg_R
+End Enum
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Public Enum StagnationFlag
+    Stagnation
+    [Static]
+End Enum
+
+''' <summary>Used in EPANetFile.3.vb.</summary>
+Public Enum SprayLossTypeSetting
+    CoefficientInput
+    DesignValueInput
+End Enum
+
+''' <summary>Used in AssignedFlow_Form.4.vb.</summary>
+Public Enum SpecificJctTypeEnum
+    Transient_Flow_Jct
+End Enum
+
+''' <summary>Used in SolutionProgress_Form.vb.</summary>
+Public Enum SolutionMethodStyle
+    flModifiedLumped
+End Enum
+
+''' <summary>Used in MDI_Form.14.vb.</summary>
+Public Enum SnapToEnum
+    OFF
+    [ON]
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum ShowPipeOnWsp
+    HideBasic
+    ShowBasic
+End Enum
+
+''' <summary>Used in Optimization_Mod.9.vb.</summary>
+Public Enum ShowInOutputEnum
+    ShowBasic
+End Enum
+
+''' <summary>Used in DesignAlertMgr_Form.3.vb.</summary>
+Public Enum SelectSpecialObjType
+    selectPipeSelection
+    selectNodeSelection
+End Enum
+
+''' <summary>Used in JunctionCommon.13.vb.</summary>
+Public Enum ScenarioComparisonType
+    CompareToClosestAncestor
+End Enum
+
+''' <summary>Used in UserOptions_Form.3.vb.</summary>
+Public Enum SCADAFileTimeType
+    eSCADA_LastPeriod
+End Enum
+
+''' <summary>Used in DBCreate_Cost_Form.13.vb.</summary>
+Public Enum RefersToTypeEnum
+    toPipeMatlSpec
+    toJunction
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+Public Enum RawDataSet_Enum
+    RawDataYValue1
+    RawDataYValue2
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum RENVEVIA_ProductCode
+    RENVEVIA_Estimator
+    RENVEVIA_Arrow
+End Enum
+
+''' <summary>Used in Graphics.8.vb.</summary>
+Public Enum RENVEVIAGraphImage
+    NumPressureImage
+End Enum
+
+''' <summary>Used in Pump_Form.21.vb.</summary>
+Public Enum RENVEVIAEventTransientControlEnums
+    TimeOnly
+    ControlledPump
+End Enum
+
+''' <summary>Used in Pump.10.vb.</summary>
+Public Enum PumpTransientDataIndex
+    pttdcSpeed
+    pttdcSuppliedPower
+End Enum
+
+''' <summary>Used in SOLVMOD2.14.vb.</summary>
+Public Enum PumpPressureTypeEnum
+    CONSTANT
+    QUADRATIC
+End Enum
+
+''' <summary>Used in PumpSuggestForm.5.vb, Solver3.vb.</summary>
+Public Enum PumpPowerType
+    PercentEff
+    typePumpPowerFixedEfficiency
+End Enum
+
+''' <summary>Used in SOLVMOD2.27.vb.</summary>
+Public Enum PumpModeEnum
+    langModeFlowHead
+End Enum
+
+''' <summary>Used in Pump.22.vb.</summary>
+Public Enum PumpCurveFittingTypeEnum
+    PumpCurveFittingTypeEquation
+    PumpCurveFittingTypeRaw
+End Enum
+
+''' <summary>Used in SOLVMOD2.27.vb.</summary>
+Public Enum PumpControlStateEnum
+    langCtrlInitial
+End Enum
+
+''' <summary>Used in SOLVMOD2.27.vb.</summary>
+Public Enum PumpControl
+    langCtrlMassFlow
+End Enum
+
+''' <summary>Used in CurveFit_Form.25.vb.</summary>
+Public Enum PropertyTypeEnum
+    iInsulationPropertyConductivity
+End Enum
+
+''' <summary>Used in Valve.9.vb.</summary>
+Public Enum PropStatusEnum
+    DefStatOK
+    defstatinvalid
+End Enum
+
+''' <summary>Used in SolveMod.15.vb.</summary>
+Public Enum ProgType
+    ChilledWater
+    Glycol
+End Enum
+
+''' <summary>Used in GraphData_Form.32.vb.</summary>
+Public Enum ProfilePathTypeEnum
+    Dynamic
+    Fixed
+End Enum
+
+''' <summary>Used in SolveMod.67.vb.</summary>
+Public Enum PrimitiveValveTypeEnum
+    ValveTypeVacuumBreaker
+End Enum
+
+''' <summary>Used in Branch_Form.6.vb.</summary>
+Public Enum PressureUnitsTypeEnum
+    PressureEnergy = 6
+    PressureBase = 6
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum PipeLinkTypeEnum
+    PipeLinkTypeNoLink
+End Enum
+
+''' <summary>Used in Valve_Form.11.vb.</summary>
+Public Enum PipeExitType
+    exitPressure
+End Enum
+
+''' <summary>Used in Common_Mod.vb, MDI_Form.CommandClick.vb.</summary>
+Public Enum PathNames
+    pathErrorLogs
+End Enum
+
+''' <summary>Used in CheckValveForceBalance_Form.4.vb.</summary>
+Public Enum ParameterUnitsEnum
+    U_Angle
+End Enum
+
+''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
+Public Enum ParameterFamilies
+    Length
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
+Public Enum ParameterCodeEnum
+    Temperature
+End Enum
+
+''' <summary>Used in SolveMod.26.vb, SolveMod.91.vb.</summary>
+Public Enum ParamUnitType
+    Temperature
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.2.vb.</summary>
+Public Enum PanelTypeEnum
+    costDB
+End Enum
+
+''' <summary>Used in Pump.14.vb.</summary>
+Public Enum PORSourceTypes
+    Not_Defined
+End Enum
+
+''' <summary>Used in Output_Mod.5.vb, Pipe_Cls.21.vb.</summary>
+Public Enum OutputParamID
+    OutPipeFluidVelocity
+    OutPipeMassFlow
+End Enum
+
+''' <summary>Used in SolveMod.67.vb.</summary>
+Public Enum OrderMedium
+    TimeValue
+End Enum
+
+''' <summary>Used in SolveMod.76.vb.</summary>
+Public Enum OptCtrlEnum
+    IndexOptDebug
+End Enum
+
+''' <summary>Used in GSCGoal.vb.</summary>
+Public Enum OpTypeEnum
+    OpMinEL
+    OpMaxGT
+End Enum
+
+''' <summary>Used in Start_Form.vb.</summary>
+Public Enum NumComponentsEnum
+    NumComponentTypes
+End Enum
+
+''' <summary>Used in CurveFit_Form.17.vb.</summary>
+Public Enum NonRadialCompFlowTypeEnum
+    FLOWTYPE_CorrectedFlow
+    FLOWTYPE_NonDimensionalFlow
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
+Public Enum MixtureFractionUnits
+    MixtureMassFraction
+    MixtureMoleFraction
+End Enum
+
+''' <summary>Used in EPANetFile.3.vb.</summary>
+Public Enum LiquidSurfTypeSetting
+    Absolute
+End Enum
+
+''' <summary>Used in SOLVMOD2.36.vb.</summary>
+Public Enum LegChokeStatusEnum
+    legChokeStatusUpstreamChoked
+End Enum
+
+''' <summary>Used in HeatExchanger_Form.3.vb.</summary>
+Public Enum JunctionCopyType
+    jccomplete
+End Enum
+
+''' <summary>Used in SolveMod.27.vb.</summary>
+Public Enum JctSolutionStatusEnum
+    jctsolutionstatusError
+    jctsolutionstatusNotSolved
+End Enum
+
+''' <summary>Used in SolveMod.39.vb.</summary>
+Public Enum JctOutputTypeEnum
+    JctOutputType_ConcentrationMassBased
+    JctOutputType_ConcentrationMoleBased
+End Enum
+
+''' <summary>Used in SOLVMOD2.31.vb.</summary>
+Public Enum JctModelStatusEnum
+    JctValveTypeTable
+    JctControlValveClosed
+End Enum
+
+''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+Public Enum JctLossCurvesEnum
+    LinearLoss
+    NonlinearLoss
+End Enum
+
+''' <summary>Used in Workspace_Form.8.vb.</summary>
+Public Enum JctIONumEnum
+    cJctElevationOut
+    cJctElevationIn
+End Enum
+
+''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+Public Enum JReliefValveRemoteTypeEnum
+    RemoteIsInlet
+    RemoteIsOutlet
+End Enum
+
+''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+Public Enum JReliefValvePressureTypeEnum
+    Pressure_Head
+    Pressure
+End Enum
+
+''' <summary>Used in Optimization_Mod.18.vb.</summary>
+Public Enum ImpellerType
+    ImpellerRatio
+    ImpellerSize
+End Enum
+
+''' <summary>Used in Pipe_Form.5.vb.</summary>
+Public Enum HTResistanceNameEnum
+    buriedPipe_Soil
+End Enum
+
+''' <summary>Used in SolveMod.35.vb.</summary>
+Public Enum HTConductivitySourceTypeEnum
+    UseConstantValue
+End Enum
+
+''' <summary>Used in OutputControl_Form.12.vb.</summary>
+Public Enum GuidesDBSections
+    OutputPreferences
+End Enum
+
+''' <summary>Used in RENVEVIAGraphFunctions.7.vb.</summary>
+Public Enum GraphDetachments
+    PumpStation
+End Enum
+
+''' <summary>Used in Output_Form.3.vb.</summary>
+Public Enum GoalObjTypes
+    GroupSumObj
+    GroupMaxMinObj
+End Enum
+
+''' <summary>Used in SolveMod.87.vb.</summary>
+Public Enum GSCJunctParamTypeEnum
+    gscJunctionPressure
+End Enum
+
+''' <summary>Used in MDI_Form.23.vb.</summary>
+Public Enum FromOrToEnum
+    toEdit
+End Enum
+
+''' <summary>Used in AS_ToleranceUC.vb, Bend_Form.2.vb.</summary>
+Public Enum FormStyleEnum
+    IterationsStyle
+    enumAFTFormStyleSpecial
+End Enum
+
+''' <summary>Used in TransientOutputFile.7.vb.</summary>
+Public Enum FluidDataSource
+    Library
+    Refrigerants
+End Enum
+
+''' <summary>Used in SOLVMOD2.29.vb.</summary>
+Public Enum FlowUnitType
+    FlowVolumetric
+    FlowMassRate
+End Enum
+
+''' <summary>Used in MDI_Form.14.vb.</summary>
+Public Enum FlowSpecEnum
+    MASS_FLOW
+    VOLUME_FLOW
+End Enum
+
+''' <summary>Used in Branch_Form.6.vb.</summary>
+Public Enum FlowRateUnitsTypeEnum
+    FlowRateVolumetric
+    FlowRateMass
+End Enum
+
+''' <summary>Used in Optimization_Mod.18.vb.</summary>
+Public Enum FlowControlEnum
+    FixedFlow
+    ControlMethod
+End Enum
+
+''' <summary>Used in Scenario.2.vb.</summary>
+Public Enum FilePathFlag
+    DemoFolder
+    ModelsFolder
+End Enum
+
+''' <summary>Used in Orifice_Form.6.vb.</summary>
+Public Enum ExitTypeEnum
+    pressureExit
+End Enum
+
+''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more.</summary>
+Public Enum ErrorCode
+    REFPROP_Fluid_Files_Not_Found_5
+    REFPROP_Cannot_Be_Used_304
+End Enum
+
+''' <summary>Used in Pipe_Form.17.vb.</summary>
+Public Enum EnumAirWater
+    iAir
+    iWater
+End Enum
+
+''' <summary>Used in SolveMod.23.vb.</summary>
+Public Enum EndPointStateEnum
+    Normal
+End Enum
+
+''' <summary>Used in DBManage_Material_Form.3.vb.</summary>
+Public Enum EDataType
+    Length
+End Enum
+
+''' <summary>Used in Encryption.vb.</summary>
+Public Enum EAppCompon
+    SitePath_MS
+    LicensePath
+End Enum
+
+''' <summary>Used in SolutionProgress_Form.vb.</summary>
+Public Enum DifferenceMethodStyle
+    DIFFERENCE_ABSOLUTE
+End Enum
+
+''' <summary>Used in HeatExchanger.12.vb.</summary>
+Public Enum DeviceTypeEnum
+    JunctionDeviceType
+End Enum
+
+''' <summary>Used in Orifice_Form.6.vb.</summary>
+Public Enum DefinedAreaEnum
+    definedAreaUnitArea
+    definedAreaUnitDiameter
+End Enum
+
+''' <summary>Used in VisualReportControl_Form.8.vb.</summary>
+Public Enum DbElementTypeEnum
+    DBEleVRPref
+End Enum
+
+''' <summary>Used in Output_Mod.3.vb.</summary>
+Public Enum DatabasesEnum
+    Core
+    RefProp
+End Enum
+
+''' <summary>Used in Optimization_Mod.18.vb.</summary>
+Public Enum DOTMethodEnum
+    DOTGA
+End Enum
+
+''' <summary>Used in VisualReportControl_Form.8.vb.</summary>
+Public Enum DBState
+    nYes
+    nNo
+End Enum
+
+''' <summary>Used in Scenario.17.vb.</summary>
+Public Enum DBDataTypesEnum
+    FluidTypeCP
+    FluidTypeOSM
+End Enum
+
+''' <summary>Used in SolveMod.17.vb.</summary>
+Public Enum CustomUnitsType
+    Time
+End Enum
+
+''' <summary>Used in SOLVMOD2.30.vb.</summary>
+Public Enum CurveFitTypeCP
+    POLY
+    BRANDING
+End Enum
+
+''' <summary>Used in FileIO_Mod.21.vb.</summary>
+Public Enum CurrentPathTypeEnum
+    CurrentPath
+    ChempakFileLoc
+End Enum
+
+''' <summary>Used in Spray.7.vb.</summary>
+Public Enum CurrencyParamNumbers
+    kTimeTransient
+End Enum
+
+''' <summary>Used in SolveMod.92.vb.</summary>
+Public Enum CostTypeEnum
+    TotalCost
+End Enum
+
+''' <summary>Used in RENVEVIAGraphFunctions.6.vb.</summary>
+Public Enum CopyWhat
+    EverySolverProperty
+End Enum
+
+''' <summary>Used in GlobalEdit_Pipe_Form.5.vb.</summary>
+Public Enum CopyObjectTypeEnum
+    CopyObjectTypeDesignTypical
+End Enum
+
+''' <summary>Used in AFTGraphFunctions.vb.</summary>
+Public Enum CopyMeFlags
+    ciDerivedData
+End Enum
+
+''' <summary>Used in RENVEVIAGraphFunctions.6.vb.</summary>
+Public Enum ControlValveEnum
+    CV_FULLY_OPEN
+    CV_NEVER_FAIL
+End Enum
+
+''' <summary>Used in SolveMod.8.vb.</summary>
+Public Enum ControlModeEnum
+    ctrlmodePRV
+End Enum
+
+''' <summary>Used in Pipe_Cls.8.vb.</summary>
+Public Enum ConductivityModelSourceTypes
+    ctUserEntered
+End Enum
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Public Enum ConditionOperator
+    Onset
+End Enum
+
+''' <summary>Used in Pipe_Form.4.vb.</summary>
+Public Enum CondApproxIndex
+    pipeConduct
+End Enum
+
+''' <summary>Used in Workspace_Mod.11.vb.</summary>
+Public Enum CompTypes
+    cJPUMP
+End Enum
+
+''' <summary>Used in Spray_Form.7.vb.</summary>
+Public Enum ColNo
+    K_Value_Pipe
+    DiameterPipe
+    PipeInletHeight
+End Enum
+
+''' <summary>Used in SolveMod.57.vb.</summary>
+Public Enum ChokeStatusEnum
+    CheckValveForwardFlow
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum ChempakErrFlags
+    UserTempBelowRange
+    UserTempAboveRange
+End Enum
+
+''' <summary>Used in TransferPipeLayout_Form.9.vb.</summary>
+Public Enum BaseTank_TankTypeEnum
+    Infinite
+    Round
+End Enum
+
+''' <summary>Used in TransferPipeLayout_Form.9.vb.</summary>
+Public Enum BaseJunction_FlowTypeEnum
+    FlowVolume
+End Enum
+
+''' <summary>Used in AreaChange.vb, Bend.vb, CheckValve.9.vb and 30 more.</summary>
+Public Enum BaseAreaType
+    UserSpecified
+    UserSpecifiedPerTube
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum BalanceToggle
+    _True
+End Enum
+
+''' <summary>Used in AnalysisSetup_Form.8.vb.</summary>
+Public Enum ApplicationNumber
+    IPT
+    CAV
+End Enum
+
+''' <summary>Used in ReliefValve_Cls.vb.</summary>
+Public Enum AppTypeEnum
+    AppTypeAFT
+    AppTypeValidate
+End Enum
+
+''' <summary>Used in AnalysisSetup/PulsationData.vb, AnalysisSetup_Form.2.vb, AnalysisSetup_Form.3.vb and 1 more.</summary>
+Public Enum App
+    DHTR
+    RC
+End Enum
+
+''' <summary>Used in AS_EnvironmentalProperties_GasUC.vb, Output_Mod.3.vb.</summary>
+Public Enum AccelerationSourceEnum
+    LinearAcceleration
+    RotationalAcceleration
+    accel_gravitational
+    accel_rotational
+End Enum
+
+''' <summary>Used in Tank_Form.7.vb.</summary>
+Public Enum AbsoluteTransientConstants
+    AbsoluteValues
+    RelativeValues
+End Enum
+
+''' <summary>Used in CommonStrings.vb.</summary>
+Public Enum AFTLanguageEnum
+    LANGUAGE_FRENCH
+    LANGUAGE_GERMAN
+End Enum
+
+''' <summary>Used in Venturi_Form.6.vb.</summary>
+Public Enum AFTImageListIndexEnum
+    iatButton_YellowCheckbox
+    iatRedX
+End Enum
+
+''' <summary>Used in Graphics.2.vb.</summary>
+Public Enum AFTDiagramLayers
+    VisualReport
+End Enum
+
+''' <summary>Used in Graphics.8.vb.</summary>
+Public Enum AFTAPINumbers
+    AFTimpulse
+    AFTpowerVB
+End Enum
+
+''' <summary>Used in Junction_Mod.9.vb, SolveMod.76.vb, SolveMod.92.vb and 2 more.</summary>
+Public Enum modelstatusEnum
+    Undefined
+    intStatusOK
+    ModelStatusNormal
+    energized
+    modelON
+    modelPerfectlyTransparent
+End Enum
+
+''' <summary>Used in Bend_Form.7.vb, HeatExchanger.11.vb, Pipe_Cls.5.vb and 1 more.</summary>
+Public Enum roughnessTypeEnum
+    rtABSOLUTE
+    rtRELATIVE
+    rtCHW
+    rtFF
+    rtFRICTIONLESS
+    rtASBESTOS
+    rtGLASS
+    rtCONSTANT_RESISTANCE
+    Roughness_Table
+    roughnessTypeADIP
+    UserEquivSandRough
+    UserFriction
+End Enum
+
+''' <summary>Used in Optimization_Mod.7.vb, SolveMod.78.vb, SolveMod.84.vb.</summary>
+Public Enum ControlValveTypeEnum
+    PressureDrop
+    pressureupstreamstatic
+    PressureDownstreamStatic
+    CvTypeManual
+    PressureReducing
+    BackPressure
+    FlowControl
+    CheckValve
+End Enum
+
+''' <summary>Used in PumpSuggestForm.3.vb, SOLVMOD2.14.vb, SolveMod.35.vb.</summary>
+Public Enum pumpFlowTypeEnum
+    LINEAR
+    MASSFLOW
+    PumpFlowTypeMass
+    Volume
+End Enum
+
+''' <summary>Used in SolveMod.67.vb.</summary>
+Public Enum measurementtypeenum
+    massflowMeas
+    volflowMeas
+    TimeMeas
+End Enum
+
+''' <summary>Used in Dialog_Mod.10.vb, Dialog_Mod.6.vb, FileIO_Mod.19.vb and 2 more.</summary>
+Public Enum demotypeEnum
+    Demo1
+    noDemo
+    demoNone
+    arrowDemoType
+    arrowAcedDemoType
+    DemoType_None
+End Enum
+
+''' <summary>Used in CheckValve.10.vb, SolveMod.15.vb.</summary>
+Public Enum AppEnum
+    Wave
+    PreWave
+    Surge
+    PreSurge
+    applVisualHammer
+End Enum
+
+''' <summary>Used in AS_SolutionMethodUC.4.vb, ComponentData.11.vb.</summary>
+Public Enum relaxationtypeEnum
+    relaxationtypeDefault
+    AutomaticRelax
+    FixedRelax
+End Enum
+
+''' <summary>Used in SOLVMOD2.12.vb, SOLVMOD2.5.vb.</summary>
+Public Enum ReliefTypeEnum
+    objVACUUM
+    objBUCKLINGPIN
+    RELIEF_VALVE_SONICFAN
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum zTeeLossTypeEnum
+    SimpleTee
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum zRelaxationEnum
+    relaxationAutomatic
+End Enum
+
+''' <summary>Used in CheckValve.10.vb.</summary>
+Public Enum verifyParamEnum
+    Efficiency_RTT
+End Enum
+
+''' <summary>Used in MDI_Form.14.vb.</summary>
+Public Enum varPrpsEnum
+    ONE_VAR_ENABLED
+End Enum
+
+''' <summary>Used in Graphics.8.vb.</summary>
+Public Enum transParamGroupEnum
+    transParamGroupPressureStatic
+End Enum
+
+''' <summary>Used in SolveMod.28.vb.</summary>
+Public Enum specialConditionWH
+    specialwhInStraightPipe
+End Enum
+
+''' <summary>Used in SolveMod.16.vb.</summary>
+Public Enum scPaths
+    scPath_DBOutputOnly
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum reliefValveClosingType
+    ManualClose
+End Enum
+
+''' <summary>Used in SizingMethodAdvancedOptions_UC.5.vb.</summary>
+Public Enum optPanelEnum
+    PanelAdvancedOptions
+End Enum
+
+''' <summary>Used in GlobalEdit_Junction_Form.vb.</summary>
+Public Enum objJctTypesEnum
+    objJctTypePump
+End Enum
+
+''' <summary>Used in SolveMod.73.vb.</summary>
+Public Enum multiscendispTypeEnum
+    multiscendispTypeMergeRows
+End Enum
+
+''' <summary>Used in Fluid_Mod.vb.</summary>
+Public Enum modeCodeEnum
+    ModelChempakTable
+End Enum
+
+''' <summary>Used in SolveMod.51.vb.</summary>
+Public Enum jOpeningTypeEnum
+    Popping
+End Enum
+
+''' <summary>Used in Graph_UC.7.vb.</summary>
+Public Enum i_ScenarioType
+    ACAScenario
+End Enum
+
+''' <summary>Used in JunctionCommon.5.vb, Pipe_Cls.30.vb, Pipe_Cls.9.vb.</summary>
+Public Enum gscVarTYPE
+    gscVarType_pipeIntRes
+End Enum
+
+''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+Public Enum geFluidInternalHeatTransferCoefficientMode
+    Automatically_Computed
+End Enum
+
+''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+Public Enum geEditGridChangeType
+    Replace_Data
+End Enum
+
+''' <summary>Used in Optimization_Mod.9.vb.</summary>
+Public Enum gJctTypeEnum
+    PUMP
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum fgrPressureRow
+    Flow_In_K_value
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+Public Enum fgrPipeJunctionCol
+    colAllPipes
+    colInKValue
+    colOutKValue
+    colElevation
+End Enum
+
+''' <summary>Used in Group_Cls.vb.</summary>
+Public Enum enumSpecialJctConditions
+    specialJctTypeAtmosBC
+End Enum
+
+''' <summary>Used in AssignedFlow_Form_Locomotive.vb.</summary>
+Public Enum enumScenarioType
+    ComponentSpec
+End Enum
+
+''' <summary>Used in Group_Cls.vb.</summary>
+Public Enum enumJunctionTypes
+    JctTypeSpray
+End Enum
+
+''' <summary>Used in SOLVMOD2.26.vb.</summary>
+Public Enum enumGammaSource
+    GAMMA_FROM_USER
+End Enum
+
+''' <summary>Used in ReliefValve_Form.16.vb.</summary>
+Public Enum enumDesignAlertCategories
+    JunctionData
+End Enum
+
+''' <summary>Used in ReliefValve_Form.16.vb.</summary>
+Public Enum enuTreeViewData
+    Junction
+End Enum
+
+''' <summary>Used in Valve_Form.12.vb.</summary>
+Public Enum en_ValveMethod
+    GenericHandbookLoss
+End Enum
+
+''' <summary>Used in Venturi_Form.6.vb.</summary>
+Public Enum elevSpecEnum
+    elevSpecNotTagged
+End Enum
+
+''' <summary>Used in GSCGoal.vb.</summary>
+Public Enum ecHeatExchangerTypeEnum
+    FiredPipeline
+End Enum
+
+''' <summary>Used in CurveFit_Form.20.vb.</summary>
+Public Enum eUnitStatus
+    Active
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eTransientDependentType
+    eTDTStatic
+End Enum
+
+''' <summary>Used in Junction_Mod.11.vb.</summary>
+Public Enum eSpecialOutputFlags
+    IncludeVerifiedYColumn
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eSameAsHead
+    eOtherDerateType
+End Enum
+
+''' <summary>Used in Valve_Form.17.vb.</summary>
+Public Enum eRENVEVIAApp
+    RENVEVIA_Fathom
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum ePumpTypes
+    ptPositiveDisplacement
+End Enum
+
+''' <summary>Used in Optimization_Mod.11.vb.</summary>
+Public Enum ePipeStatus
+    passedconstraint
+End Enum
+
+''' <summary>Used in Optimization_Mod.11.vb.</summary>
+Public Enum ePipeSpecialCondition
+    closed
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum ePipeResistances
+    BuriedAndExposed
+    BuriedOnly
+End Enum
+
+''' <summary>Used in Valve_Form.14.vb.</summary>
+Public Enum eParametersEnum
+    Time
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum eParameterSimpleType
+    HeatTransferCoeff
+End Enum
+
+''' <summary>Used in UniquePipe.vb.</summary>
+Public Enum ePROPERTY
+    Density
+End Enum
+
+''' <summary>Used in SizingDesignRequirements_UC.10.vb.</summary>
+Public Enum eOptimizationPanels
+    DesignRequirements
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eLinkType
+    Local
+End Enum
+
+''' <summary>Used in DesignNotebook.vb.</summary>
+Public Enum eJunction
+    Pump
+End Enum
+
+''' <summary>Used in Optimization_Mod.11.vb.</summary>
+Public Enum eGeometry
+    ductrectangular
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eFourQuadDataAngleType
+    eAlphaDegreesVoidFraction
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+Public Enum eFormNumber
+    AnalysisSetupForm
+End Enum
+
+''' <summary>Used in SOLVMOD2.33.vb.</summary>
+Public Enum eFluidPositions
+    PRIMARY_FLUID
+End Enum
+
+''' <summary>Used in SOLVMOD2.33.vb.</summary>
+Public Enum eFluidDatabaseType
+    USER_SPECIFIED
+End Enum
+
+''' <summary>Used in CheckValve_Form.7.vb.</summary>
+Public Enum eDAVersion
+    NewStyle
+End Enum
+
+''' <summary>Used in Pipe_Form.15.vb.</summary>
+Public Enum eConductivityOrFouling
+    Conductivity
+End Enum
+
+''' <summary>Used in WorkspaceLayers_ColorMap_Form.4.vb.</summary>
+Public Enum eCavitationModel
+    DiscreteIncremental
+End Enum
+
+''' <summary>Used in CheckValve_Form.7.vb.</summary>
+Public Enum eBaseAreaType
+    User
+End Enum
+
+''' <summary>Used in Pump.11.vb.</summary>
+Public Enum eAbsoluteTimeType
+    eATStartTime
+End Enum
+
+''' <summary>Used in JunctionMorph_Mod.vb.</summary>
+Public Enum diaInputTypeEnum
+    KInput
+End Enum
+
+''' <summary>Used in SolveMod.9.vb.</summary>
+Public Enum costsourceEnum
+    costsourceValue
+End Enum
+
+''' <summary>Used in Optimization_Mod.19.vb.</summary>
+Public Enum costdbFormatEnum
+    FormatTypeDB
+End Enum
+
+''' <summary>Used in CheckValve.10.vb.</summary>
+Public Enum componentJunctionType
+    checkValve
+End Enum
+
+''' <summary>Used in SOLVMOD2.24.vb.</summary>
+Public Enum chempakProperty
+    Viscosity
+End Enum
+
+''' <summary>Used in ComponentData.11.vb.</summary>
+Public Enum accelSourceEnum
+    accelGravity
+End Enum
+
+''' <summary>Used in SOLVMOD2.32.vb.</summary>
+Public Enum ZTEMDataType2
+    ABSOLUTE_P
+End Enum
+
+''' <summary>Used in Workspace_Form.4.vb.</summary>
+Public Enum WorkspaceToolboxStateEnum
+    ToolboxNoExpandoOrFloat
+End Enum
+
+''' <summary>Used in JunctionCommon.13.vb.</summary>
+Public Enum WorkspaceLayerCategory
+    Objects
+End Enum
+
+''' <summary>Used in Pipe_Cls.8.vb.</summary>
+Public Enum WaveSpeedSources
+    UserEntered
+End Enum
+
+''' <summary>Used in ComponentData.11.vb.</summary>
+Public Enum ViscosityModelEnum
+    ViscosityModelWater
+End Enum
+
+''' <summary>Used in Pipe_Cls.9.vb.</summary>
+Public Enum ViscosityDataChoiceEnum
+    NSL
+End Enum
+
+''' <summary>Used in Pump.10.vb.</summary>
+Public Enum ViscosityCorrectionEnum
+    VCDisable
+End Enum
+
+''' <summary>Used in Pump.22.vb.</summary>
+Public Enum ViscCorrEnum
+    HydraulicInstitute
+End Enum
+
+''' <summary>Used in ImpulseImport.4.vb.</summary>
+Public Enum VertexEnum
+    Z_Vertex
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum VariableTypes
+    VarPropType
+    ConstantPropType
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum VariablePropertyOption
+    VariableDensity
+End Enum
+
+''' <summary>Used in SolveMod.8.vb.</summary>
+Public Enum VapReqdPressureOption
+    vpresAreaMethod
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum ValveTransientSpecialConditionValue
+    NoSpecialCondition
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum ValveStateValue
+    Open
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum ValveSpecialConditionValue
+    NoSpecialCondition
+End Enum
+
+''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+Public Enum ValveConditionConstants
+    Initial
+End Enum
+
+''' <summary>Used in SolveMod.89.vb.</summary>
+Public Enum ValueTypeEnum
+    [String]
+End Enum
+
+''' <summary>Used in SOLVMOD2.29.vb.</summary>
+Public Enum ValueKnown
+    VALUE_KNOWN
+End Enum
+
+''' <summary>Used in Graphics.6.vb.</summary>
+Public Enum VRFilterSummaryEnum
+    vSortAllJuncs
+End Enum
+
+''' <summary>Used in ReliefValve_Cls.vb.</summary>
+Public Enum UnitsTypeEnum
+    UnitsTypeXPercentTrans
+End Enum
+
+''' <summary>Used in GraphData_Form.19.vb.</summary>
+Public Enum UnitsSystemOptionEnum
+    US12_hr_kw
+End Enum
+
+''' <summary>Used in ControlValve_Form.5.vb.</summary>
+Public Enum UnitsPower
+    toOneOff
+End Enum
+
+''' <summary>Used in OutputControl_Form.12.vb, UnitFamily_Cls.vb.</summary>
+Public Enum UnitStatus
+    usCurrent
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.14.vb.</summary>
+Public Enum UnitDomain
+    UnitDomainLength
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.15.vb.</summary>
+Public Enum UNITS_CATEGORIES
+    LENGTH
+End Enum
+
+''' <summary>Used in Pipe_Cls.10.vb.</summary>
+Public Enum TriStateEnum
+    [False]
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum TransientTimeEnumValue
+    Relative
+End Enum
+
+''' <summary>Used in Output_Form.2.vb.</summary>
+Public Enum TransientMaxMinType
+    resultsMinMax
+End Enum
+
+''' <summary>Used in ComponentData.8.vb.</summary>
+Public Enum ThreeOrTwoWayECTCVKV
+    TwoWay
+End Enum
+
+''' <summary>Used in Pump.14.vb.</summary>
+Public Enum ThermalEffTypes
+    ConstantEfficiency
+End Enum
+
+''' <summary>Used in Pump.22.vb.</summary>
+Public Enum ThermalEffEnum
+    ThermalEffTypeIsentropic
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum TeeWyeDiagramArrangementEnum
+    AutomaticLayout
+End Enum
+
+''' <summary>Used in SOLVMOD2.6.vb.</summary>
+Public Enum SystemDatabaseSource
+    ChemPak
+End Enum
+
+''' <summary>Used in SolveMod.66.vb.</summary>
+Public Enum SwitchEnum
+    switchOptionOn
+End Enum
+
+''' <summary>Used in Pump_Form.6.vb.</summary>
+Public Enum SupportedConfigurationEnum
+    CONFIG_Jct
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum SubmergedPumpEnum
+    yesSubmergedPump
+End Enum
+
+''' <summary>Used in SOLVMOD2.6.vb, Spray.2.vb, Spray.4.vb and 4 more.</summary>
+Public Enum SprayType
+    SPARGER
+End Enum
+
+''' <summary>Used in SOLVMOD2.13.vb.</summary>
+Public Enum SpecialJctType
+    SJ_MASS_BAL_ONLY
+End Enum
+
+''' <summary>Used in SolveMod.24.vb.</summary>
+Public Enum SpecialConditionSolverNumber
+    PAD
+End Enum
+
+''' <summary>Used in SOLVMOD2.7.vb.</summary>
+Public Enum SonicSpeedAccuracyEnum
+    Accurate
+End Enum
+
+''' <summary>Used in SOLVMOD2.7.vb.</summary>
+Public Enum SolverLegtypeEnum
+    Leg_Con
+End Enum
+
+''' <summary>Used in SOLVMOD2.32.vb.</summary>
+Public Enum SolverLegTypes
+    POWER
+End Enum
+
+''' <summary>Used in SOLVMOD2.14.vb.</summary>
+Public Enum SolverBranchQMSTEnum
+    STAGNATION
+End Enum
+
+''' <summary>Used in AS_ToleranceUC.vb.</summary>
+Public Enum SolutionFileStatusEnum
+    solutionFileNotSaved
+End Enum
+
+''' <summary>Used in Pump_Form.8.vb.</summary>
+Public Enum SlurryFluidType
+    Liquid
+End Enum
+
+''' <summary>Used in Pump.14.vb.</summary>
+Public Enum SlurryFlowTypes
+    Clean
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum ShowNameNumEnum
+    snNone
+End Enum
+
+''' <summary>Used in ControlValve_Form.8.vb.</summary>
+Public Enum SetpointSpecCondition
+    FixedSetpoint
+End Enum
+
+''' <summary>Used in ModelDataControl_Form.2.vb, SelectSpecial_Form.vb.</summary>
+Public Enum SelectObjType
+    SelectHydraulicJctObjType
+End Enum
+
+''' <summary>Used in ModelData_Mod.6.vb.</summary>
+Public Enum ScreenPopulation
+    POP_GoalSeekAndControl
+End Enum
+
+''' <summary>Used in Scenario.5.vb, ScenarioMgr_UC.vb.</summary>
+Public Enum ScenarioType
+    ScenarioTypePFA
+End Enum
+
+''' <summary>Used in SolveMod.10.vb.</summary>
+Public Enum ScenarioEnum
+    CurrentScenario
+End Enum
+
+''' <summary>Used in Pump.14.vb.</summary>
+Public Enum ReverseFlowTypes
+    Prevention_Disallowed
+End Enum
+
+''' <summary>Used in Pipe_Cls.23.vb.</summary>
+Public Enum ResTypes
+    Conduction
+End Enum
+
+''' <summary>Used in SOLVMOD2.19.vb.</summary>
+Public Enum ReliefValveTypes
+    EN14918
+End Enum
+
+''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+Public Enum ReliefValveBaseAreaTypeEnum
+    User_Defined_ID
+End Enum
+
+''' <summary>Used in SizingCostAssignments_UC.3.vb, SolutionProgress_Form.vb.</summary>
+Public Enum Refreshing
+    None
+End Enum
+
+''' <summary>Used in ScenarioManager.10.vb.</summary>
+Public Enum ReadOnlyScenarioEnum
+    ReadOnlyScenario
+End Enum
+
+''' <summary>Used in CheckValve_Form.8.vb.</summary>
+Public Enum RawDataReferenceType
+    TransientData
+End Enum
+
+''' <summary>Used in OutputControl_Form.10.vb.</summary>
+Public Enum RENVEVIAObjectType
+    PipeObj
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum PumpMaxEfficiencyfor
+    UseWarman
+End Enum
+
+''' <summary>Used in Pump.6.vb.</summary>
+Public Enum PumpFlowrateTypes
+    Rotationally_Dynamic
+End Enum
+
+''' <summary>Used in SolveMod.51.vb.</summary>
+Public Enum PumpDeviceEnum
+    jPumpControlDevice
+End Enum
+
+''' <summary>Used in PumpSuggestForm.5.vb.</summary>
+Public Enum PumpCurveType
+    HeadCapacity
+End Enum
+
+''' <summary>Used in SolveMod_InitialGuess.vb.</summary>
+Public Enum PumpControlState
+    SetDP
+End Enum
+
+''' <summary>Used in SolveMod.28.vb.</summary>
+Public Enum PumpControlEnum
+    pumpctrlCheckValve
+End Enum
+
+''' <summary>Used in Pump.3.vb.</summary>
+Public Enum PumpAbsTimeEnum
+    PumpAbsoluteTimeViscosity
+End Enum
+
+''' <summary>Used in Pump.9.vb.</summary>
+Public Enum PropertyStatus
+    StatStatusUndefined
+End Enum
+
+''' <summary>Used in ControlValve.10.vb.</summary>
+Public Enum PropertyDefinitionErrorCode
+    GEN_IGNORABLE
+End Enum
+
+''' <summary>Used in Graphics.vb.</summary>
+Public Enum ProgramIdentifier
+    Norlatra
+End Enum
+
+''' <summary>Used in Start_Form.vb.</summary>
+Public Enum PrimaryFormEnum
+    FormFluid
+End Enum
+
+''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+Public Enum PressureTypeConstants
+    [Static]
+End Enum
+
+''' <summary>Used in GraphList_Form.6.vb.</summary>
+Public Enum PressureParameterEnum
+    fluidStaticTotal
+End Enum
+
+''' <summary>Used in ComponentData.11.vb.</summary>
+Public Enum PresetFluidTypeEnum
+    fluidCustom
+End Enum
+
+''' <summary>Used in SOLVMOD2.18.vb.</summary>
+Public Enum PositionType
+    Out
+End Enum
+
+''' <summary>Used in Pipe_Cls.25.vb.</summary>
+Public Enum PipeSpecialCondTypes
+    ptpclosed
+End Enum
+
+''' <summary>Used in SOLVMOD2.33.vb.</summary>
+Public Enum PipeSolnStatus_Enum
+    NO_SOLUTION
+End Enum
+
+''' <summary>Used in GraphData_Form.19.vb.</summary>
+Public Enum PipeParamEnum
+    pipeparamSegmentVelocity
+End Enum
+
+''' <summary>Used in SOLVMOD2.29.vb.</summary>
+Public Enum PipeJoinLosses
+    LOSS_COEFFICIENT
+End Enum
+
+''' <summary>Used in ModelData_Mod.6.vb.</summary>
+Public Enum PipeGSCParamType
+    eResult_PipeFrictionFactor
+End Enum
+
+''' <summary>Used in Optimization_Mod.22.vb.</summary>
+Public Enum PipeEntryEnum
+    OptimizeDiamOnly
+End Enum
+
+''' <summary>Used in Pump_Form.8.vb.</summary>
+Public Enum PerformanceDeratingAccousticsMethod
+    API_11L_1987
+End Enum
+
+''' <summary>Used in Bend_Form.5.vb.</summary>
+Public Enum ParameterDataEnum
+    ElevationSpecifiedNormal
+End Enum
+
+''' <summary>Used in Pump.6.vb.</summary>
+Public Enum ParamTypesEnum
+    ParamTypeTime
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.12.vb.</summary>
+Public Enum PanelLockEnum
+    opt_DB_Modify
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.9.vb.</summary>
+Public Enum PanelID
+    LOCKED
+End Enum
+
+''' <summary>Used in AFTAPI.4.vb, MDI_Form.17.vb.</summary>
+Public Enum OutputEnum
+    Output_None
+End Enum
+
+''' <summary>Used in JunctionMorph_Mod.vb.</summary>
+Public Enum OrificeTypeEnum
+    SimpleSharpInlet
+End Enum
+
+''' <summary>Used in JunctionMorph_Mod.vb.</summary>
+Public Enum OrificeLossTypeEnum
+    OrificeLossK
+End Enum
+
+''' <summary>Used in Pipe_Form.11.vb.</summary>
+Public Enum OptimizeLevels
+    NoSize
+End Enum
+
+''' <summary>Used in Optimization_Mod.26.vb.</summary>
+Public Enum OptimizationTypeEnum
+    ProgressiveRelaxation
+End Enum
+
+''' <summary>Used in Optimization_Mod.17.vb.</summary>
+Public Enum OptimizationStatusType
+    StatusFeasibleSolutionFound
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
+Public Enum OptimizationPanelsEnum
+    costDB
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.12.vb.</summary>
+Public Enum OptimizationMode
+    CostOptimization
+End Enum
+
+''' <summary>Used in SizingCostDatabase_UC.14.vb.</summary>
+Public Enum OptControlLockType
+    CostDB
+End Enum
+
+''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
+Public Enum ObjectCategory
+    Spatial
+End Enum
+
+''' <summary>Used in GraphMultiScenarioPumpVsSys_Form.vb.</summary>
+Public Enum NodeChangeTypeEnum
+    CheckedState
+End Enum
+
+''' <summary>Used in SolveMod.71.vb.</summary>
+Public Enum MultiScenarioDisplayTypeEnum
+    MSDISPLAY_CLUSTER
+End Enum
+
+''' <summary>Used in TeeWye_Form.3.vb.</summary>
+Public Enum MenuCheckedState
+    MenuChecked
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.14.vb.</summary>
+Public Enum MaxMinTransientOptions
+    MaxMinTransientMaxMin
+End Enum
+
+''' <summary>Used in Pump.22.vb.</summary>
+Public Enum MaxEfficiencyEnum
+    maxEfficiencyTypeGPM
+End Enum
+
+''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
+Public Enum MatrixMethod_ModuleEnum
+    Gaussian
+End Enum
+
+''' <summary>Used in SolveMod.81.vb.</summary>
+Public Enum MasterOutputFlags
+    OUTPUT_STATUS
+End Enum
+
+''' <summary>Used in Workspace_Mod.2.vb.</summary>
+Public Enum LinkColorModeEnum
+    LinkColorNone
+End Enum
+
+''' <summary>Used in WorkspaceLayers_DisplayText_ObjSelections_UC.vb.</summary>
+Public Enum LayerCategories
+    Cat1_display_textItems
+End Enum
+
+''' <summary>Used in SolveMod.8.vb.</summary>
+Public Enum LJUnitTypeEnum
+    timeunit
+End Enum
+
+''' <summary>Used in SolveMod.27.vb.</summary>
+Public Enum JunctionTeeKFactorPossibilities
+    jcttkfRestrictionFlowDirection
+End Enum
+
+''' <summary>Used in SOLVMOD2.29.vb.</summary>
+Public Enum JunctionStatus
+    HYDRO_SOLJUNC
+End Enum
+
+''' <summary>Used in ControlValve.4.vb.</summary>
+Public Enum JunctionStateEnum
+    jctstOpen
+End Enum
+
+''' <summary>Used in Spray.9.vb.</summary>
+Public Enum JunctionElementTypes
+    eJctSpray
+End Enum
+
+''' <summary>Used in Branch_Form.6.vb.</summary>
+Public Enum JctSizeTypeEnum
+    JctSizeAll
+End Enum
+
+''' <summary>Used in SOLVE.Mod.vb.</summary>
+Public Enum JctCtrlStateEnum
+    jctctrlLevelRx
+End Enum
+
+''' <summary>Used in SOLVMOD2.6.vb.</summary>
+Public Enum JPresKnown_Type
+    STAGNANT
+End Enum
+
+''' <summary>Used in Pipe_Form.14.vb.</summary>
+Public Enum InsulationDataSource
+    Database
+    Custom
+    Unspecified
+End Enum
+
+''' <summary>Used in Start_Form.vb.</summary>
+Public Enum InstallLevelEnum
+    InstallForChempakData
+End Enum
+
+''' <summary>Used in ComponentData.8.vb.</summary>
+Public Enum ImpellerTypeEnum
+    ImpellerRatio
+End Enum
+
+''' <summary>Used in Junction_Mod.8.vb.</summary>
+Public Enum ImageSizeEnum
+    isizeUndefined
+End Enum
+
+''' <summary>Used in SolveMod.73.vb.</summary>
+Public Enum HeaderTwoLinesType
+    wrap1
+End Enum
+
+''' <summary>Used in Start_Form.vb.</summary>
+Public Enum HXAvailEnum
+    XferMetLast
+End Enum
+
+''' <summary>Used in ScenarioManager.7.vb.</summary>
+Public Enum GoSnapSettingsEnum
+    GoSnapNone
+End Enum
+
+''' <summary>Used in SolveMod.35.vb.</summary>
+Public Enum GlobalNusseltCorrelationEnum
+    Usage1
+End Enum
+
+''' <summary>Used in SolveMod.87.vb.</summary>
+Public Enum GSCSurgeParamTypeEnum
+    gscSurgeTankPressure
+End Enum
+
+''' <summary>Used in SolveMod.87.vb.</summary>
+Public Enum GSCPipeParamTypeEnum
+    gscPipeFlowrate
+End Enum
+
+''' <summary>Used in Renumber_UC.vb.</summary>
+Public Enum FrmMain_MDILoadedForms
+    MDI_HeadlossGradientGraph
+End Enum
+
+''' <summary>Used in RefProp.vb.</summary>
+Public Enum FractionUnits
+    Mole_Mole_3
+End Enum
+
+''' <summary>Used in ComponentData.11.vb, RefProp.vb.</summary>
+Public Enum FractionType
+    Percent
+End Enum
+
+''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
+Public Enum FluidPropertyCalcTypeEnum
+    fluidPropertyConductivity
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.3.vb, RefProp.vb.</summary>
+Public Enum FluidDatabaseSource
+    REFPROP_SOURCE_8
+    REFPROP_SOURCE_10
+End Enum
+
+''' <summary>Used in DesignNotebook.vb.</summary>
+Public Enum FluidCompType
+    CustomFluid
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum FluidCanteraObjectIdx
+    BayerLiquor
+End Enum
+
+''' <summary>Used in SOLVE.Mod.vb.</summary>
+Public Enum FlowDirectionEnum
+    flowDirectionUndefined
+End Enum
+
+''' <summary>Used in SolveMod.15.vb.</summary>
+Public Enum FileTypes
+    OutputDir
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+Public Enum FieldRefEnum
+    JctRef
+End Enum
+
+''' <summary>Used in ExcelExportManager_Form.9.vb.</summary>
+Public Enum FieldDataObjType
+    FieldDataTypePipe
+End Enum
+
+''' <summary>Used in Spray.3.vb.</summary>
+Public Enum FactorEnum
+    Length2
+End Enum
+
+''' <summary>Used in MDI_Form.11.vb.</summary>
+Public Enum FORMMultiFluidWarnings
+    ShowForm_Renamed
+End Enum
+
+''' <summary>Used in ExcelExportManager.2.vb.</summary>
+Public Enum ExportMode
+    ExportSingleWorkbook
+End Enum
+
+''' <summary>Used in CommonNumbers.vb.</summary>
+Public Enum ExponentialEnum
+    Exponential
+End Enum
+
+''' <summary>Used in JunctionCommon.4.vb.</summary>
+Public Enum ExchangerTypeEnum
+    ExchangerTypeNaturalConvection
+End Enum
+
+''' <summary>Used in Pipe_Form.4.vb.</summary>
+Public Enum ErrLvlEnum
+    ErrLvl_Warning
+End Enum
+
+''' <summary>Used in Pump_Form.15.vb.</summary>
+Public Enum E_PumpCategory
+    Compressor
+End Enum
+
+''' <summary>Used in DBManage_Material_Form.3.vb.</summary>
+Public Enum EItem
+    Insulation
+End Enum
+
+''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+Public Enum ECompressibilityFactor
+    Value_of_Z
+End Enum
+
+''' <summary>Used in SolveMod.68.vb.</summary>
+Public Enum DisplayModeType
+    Show_Single_Scenario
+End Enum
+
+''' <summary>Used in ComponentData.16.vb.</summary>
+Public Enum DifferenceMethodEnum
+    fdForwardDifferenceMethod
+End Enum
+
+''' <summary>Used in Pipe_Form.14.vb.</summary>
+Public Enum DiameterVariationType
+    ContinuousSizeRange
+End Enum
+
+''' <summary>Used in JunctionMorph_Mod.vb.</summary>
+Public Enum DiaAreaInputTypeEnum
+    AreaInput
+End Enum
+
+''' <summary>Used in SolveMod.66.vb.</summary>
+Public Enum DetailedOptEnum
+    DetailedOptBooleanTrue
+End Enum
+
+''' <summary>Used in Optimization_Mod.24.vb.</summary>
+Public Enum DesignType
+    RECTANGULAR
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum DependentDataEnumValue
+    NotUsed
+End Enum
+
+''' <summary>Used in Scenario.2.vb.</summary>
+Public Enum DemoMode
+    Edition_Demo
+End Enum
+
+''' <summary>Used in Dialog_Mod.2.vb.</summary>
+Public Enum DemoLevels
+    Utilities
+End Enum
+
+''' <summary>Used in DatabaseObject.vb.</summary>
+Public Enum DatabaseObjectEnum
+    DB_Engineering
+End Enum
+
+''' <summary>Used in SolveMod.27.vb.</summary>
+Public Enum CustomUnitGroupIndex
+    cugidInputTime
+End Enum
+
+''' <summary>Used in SOLVMOD2.14.vb.</summary>
+Public Enum CurveFitEnum
+    THIRD_QUADRANT_DIMENSIONLESS_COEFFICIENTS
+End Enum
+
+''' <summary>Used in Optimization_Mod.2.vb.</summary>
+Public Enum CostSourceTypeEnuM
+    CostSourceInternal
+End Enum
+
+''' <summary>Used in DBCreate_Cost_Form.7.vb.</summary>
+Public Enum CostPageTypeEnum
+    PageAddLoss
+End Enum
+
+''' <summary>Used in SolveMod.66.vb.</summary>
+Public Enum CostOrSizingEnum
+    Level2ForOptimzeAndCost
+End Enum
+
+''' <summary>Used in UserOptions_Form.7.vb.</summary>
+Public Enum ConvertUnitSourceEnum
+    ConvertUnitSourceTable
+End Enum
+
+''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
+Public Enum ConversionTypes
+    convertPressure
+End Enum
+
+''' <summary>Used in SolveMod.84.vb.</summary>
+Public Enum ControlStates
+    TypicalState
+End Enum
+
+''' <summary>Used in SOLVMOD2.13.vb.</summary>
+Public Enum ControlPumpState
+    PumpCurveLimitFound
+End Enum
+
+''' <summary>Used in Workspace_Mod.4.vb.</summary>
+Public Enum ConstantDensityEnum
+    CONSTANT_DENSITY
+End Enum
+
+''' <summary>Used in Junction_Mod.13.vb.</summary>
+Public Enum Connected_Pipe
+    P1
+End Enum
+
+''' <summary>Used in Pipe_Cls.15.vb.</summary>
+Public Enum ConnectLocationEnum
+    Upstream
+End Enum
+
+''' <summary>Used in SOLVMOD2.5.vb.</summary>
+Public Enum ConductivityTypeEnum
+    FIXED
+End Enum
+
+''' <summary>Used in SolveMod.65.vb.</summary>
+Public Enum ConductivitySourceTypeEnum
+    EQUATION
+End Enum
+
+''' <summary>Used in Junction_Mod.9.vb.</summary>
+Public Enum ConditionEnum
+    ValveEnabled
+End Enum
+
+''' <summary>Used in OptionsWkspColors_UC.vb.</summary>
+Public Enum ComplexityLevels
+    BASIC_SCENARIOS
+End Enum
+
+''' <summary>Used in AS_ToleranceUC.vb.</summary>
+Public Enum ComplexityEnum
+    COMPLEXITY_EXPERT
+End Enum
+
+''' <summary>Used in SolveMod.27.vb.</summary>
+Public Enum CompMode
+    dem05
+End Enum
+
+''' <summary>Used in HeatExchanger.4.vb.</summary>
+Public Enum CompConnectEnum
+    cnJHEX
+End Enum
+
+''' <summary>Used in Screen_Form.6.vb.</summary>
+Public Enum ComboListEqptEnum
+    Loss_JunctionEnum
+End Enum
+
+''' <summary>Used in Solver3.vb.</summary>
+Public Enum CntlValveTypes
+    typeCntlValveFL
+End Enum
+
+''' <summary>Used in SOLVMOD2.29.vb.</summary>
+Public Enum ChokeStates
+    CHOKED_FLOW
+End Enum
+
+''' <summary>Used in Workspace_Mod.4.vb.</summary>
+Public Enum ChempakPhaseEnum
+    LIQUID
+End Enum
+
+''' <summary>Used in SolveMod.61.vb.</summary>
+Public Enum CheckValveType
+    checkValveSpray
+End Enum
+
+''' <summary>Used in Pipe_Cls.10.vb.</summary>
+Public Enum CheckBoxEnum
+    Checked
+End Enum
+
+''' <summary>Used in MDI_Form.17.vb.</summary>
+Public Enum BoolStateeNUM
+    BoolTOG
+End Enum
+
+''' <summary>Used in Junction_Mod.11.vb.</summary>
+Public Enum BaseAreaSpecificTypeConstants
+    UseSpecificArea
+    DerivedArea
+    AddedDuct
+    UserEntered
+    UserDiameter
+End Enum
+
+''' <summary>Used in MDI_Form.14.vb.</summary>
+Public Enum AvailabilityEnum
+    LAUNCHER
+End Enum
+
+''' <summary>Used in AssignedPressure_Form.frm.vb.</summary>
+Public Enum AppearanceFormStyleEnum
+    SecondaryForm
+End Enum
+
+''' <summary>Used in Pump_Form.9.vb.</summary>
+Public Enum AlertTypeCodes
+    alertPump
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum AddPipePressureLossTypeEnum
+    Velocity
+End Enum
+
+''' <summary>Used in CheckValve.8.vb.</summary>
+Public Enum AddPipeFlowValueEnum
+    Velocity
+End Enum
+
+''' <summary>Used in SolveMod.61.vb.</summary>
+Public Enum AddLossIdentifierENUM
+    aliVSCV
+End Enum
+
+''' <summary>Used in Chempak.7.vb.</summary>
+Public Enum AFT_Fluid_Database
+    DBase_CP2015
+End Enum
+
+''' <summary>Used in SOLVMOD2.35.vb.</summary>
+Public Enum AFTTipTypes
+    CalcJSPL_dB
+End Enum
+
+''' <summary>Used in Separator.vb.</summary>
+Public Enum AFTParameterEnum
+    datalistSeparatorType
+End Enum
