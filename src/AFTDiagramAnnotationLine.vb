@@ -237,7 +237,7 @@ Class AFTDiagramAnnotationLine
     ''' While the line is moved with Shift held down, shows a dashed guide
     ''' to the nearest point in 15 degree steps around the line start.
     ''' </summary>
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         MyBase.Paint(g, view)
 
         ' The guide and snap apply only while Shift is held during a move.

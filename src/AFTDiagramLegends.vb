@@ -50,7 +50,7 @@ Class GoAFTLegend
             fontf = New Font(font, FontStyle.Regular)
         End If
         TextSections.Add(New GoAFTLegendTextSection(text, fontf, align, textcolor, mapcolor, pad))
-        Dim g As Graphics = FORMVisual.DiagramVR.CreateGraphics
+        Dim g As System.Drawing.Graphics = FORMVisual.DiagramVR.CreateGraphics
         ' Measured with wrapping at the current width minus horizontal padding, capped at 2000
         ' high.
         Dim textSize As SizeF = g.MeasureString(text, fontf, New SizeF(Width - pad.Left - pad.Right, 2000))

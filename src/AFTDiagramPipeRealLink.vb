@@ -122,7 +122,7 @@ Friend Class AFTDiagramPipeRealLink
         End Set
     End Property
     Private myseg As Integer
-    Public Sub PaintIsoPaths(g As Graphics)
+    Public Sub PaintIsoPaths(g As System.Drawing.Graphics)
 
         Dim ls = Me
         Dim myNearestPointIndex As Integer
@@ -239,7 +239,7 @@ Friend Class AFTDiagramPipeRealLink
         End If
         Return True
     End Function
-    Public Sub Animate(ByVal g As Graphics)
+    Public Sub Animate(ByVal g As System.Drawing.Graphics)
         Dim ls = Me
         ' Wraps to the first segment after the last one, and also when the link has lost points
         ' since the last frame.

@@ -28,7 +28,7 @@ Partial Module AFTGraphFunctions
             With JctObj(JctIndexFromTag(jtag))
                 ' A pump that is not centrifugal, or has CurrentConfig 0, clears the result. For a
                 ' single pump, this check alone decides the return value.
-                If .JPump.PumpType <> PumpTypeEnum.TYPE_CENTRIFUGAL Or .JPump.CurrentConfig = 0 Then CheckPumpCurvesIdentical = False
+                If .JPump.PumpType <> PumpTypeEnum.PumpTypeCurve Or .JPump.CurrentConfig = 0 Then CheckPumpCurvesIdentical = False
             End With
         Next jtag
 
@@ -263,7 +263,7 @@ Partial Module AFTGraphFunctions
         If ForceActualSpeed Or JctObj(JctIndex).JPump.IsPumpControlling Then
             Return GetPumpSpeed(JctIndex, False)
         Else
-            If JctObj(JctIndex).JPump.PumpType = PumpTypeEnum.TYPE_CENTRIFUGAL And JctObj(JctIndex).JPump.ControlType = ControlTypeEnum.TYPE_CURVE_PAIR Then
+            If JctObj(JctIndex).JPump.PumpType = PumpTypeEnum.PumpTypeCurve And JctObj(JctIndex).JPump.ControlType = ControlTypeEnum.TYPE_CURVE_PAIR Then
                 Return JctObj(JctIndex).JPump.Speed
             Else
                 Return 1.0!

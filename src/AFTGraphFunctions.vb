@@ -193,7 +193,7 @@ Partial Module AFTGraphFunctions
                     ' recomputation from the original polynomial.
                     If JctObj(PumpWorkingDataByIndex(PumpAffinityTag).PumpIndex).JPump.CompressorBaseDensity > 0 Then DataTableCorrectionRequired = True
 
-                    JctObj(PumpWorkingDataByIndex(PumpAffinityTag).PumpIndex).JPump.PumpType = PumpTypeEnum._DesignFrictionGrowth
+                    JctObj(PumpWorkingDataByIndex(PumpAffinityTag).PumpIndex).JPump.PumpType = PumpTypeEnum.PumpTypeCurve
                     JctObj(PumpWorkingDataByIndex(PumpAffinityTag).PumpIndex).JPump.DesignFlowHeadUnits = Instruction.FlowUnits
                 Next
             Else
@@ -204,7 +204,7 @@ Partial Module AFTGraphFunctions
                     If IsFirstPump Then
                         IsFirstPump = False
                         JctObj(PumpWorkingDataByIndex(PumpAffinityTag).PumpIndex).JPump.PumpType = If(Instruction.FlowType = FlowTypeEnum.TYPE_VOLFLOW, _
-                                                                                                      PumpTypeEnum._DesignFlowHead, PumpTypeEnum._DesignMassFlowHead)
+                                                                                                      PumpTypeEnum.PumpTypeVolFlow, PumpTypeEnum.PumpTypeMassFlow)
                         JctObj(PumpWorkingDataByIndex(PumpAffinityTag).PumpIndex).JPump.DesignFlowHeadUnits = Instruction.FlowUnits
                         JctObj(PumpWorkingDataByIndex(PumpAffinityTag).PumpIndex).SpecialCondition = eJctSpecialCondition._SCPumpSpecialCondition_Active
                     Else
@@ -405,7 +405,7 @@ Partial Module AFTGraphFunctions
 
                     Dim correctBackPumpRelationship As Boolean = True
                     For Each pumpTag In PumpWorkingDataByIndex.Keys
-                        If JctObj(PumpWorkingDataByIndex(pumpTag).PumpIndex).JPump.PumpType > PumpTypeEnum._NoType Then
+                        If JctObj(PumpWorkingDataByIndex(pumpTag).PumpIndex).JPump.PumpType > PumpTypeEnum.PumpTypeCurve Then
                             correctBackPumpRelationship = False
                             Exit For
                         End If
@@ -417,7 +417,7 @@ Partial Module AFTGraphFunctions
                     If correctBackPumpRelationship And DataTableCorrectionRequired Then
                         UpstreamValue = 0
                         For Each pumpTag In PumpWorkingDataByIndex.Keys
-                            JctObj(PumpWorkingDataByIndex(pumpTag).PumpIndex).JPump.PumpType = PumpTypeEnum._NoType
+                            JctObj(PumpWorkingDataByIndex(pumpTag).PumpIndex).JPump.PumpType = PumpTypeEnum.PumpTypeCurve
                             For n = 0 To 4
                                 '-- set the JCT polynomial to the original parallel data values
                                 SolveMod.JctConstant(PumpWorkingDataByIndex(pumpTag).PumpIndex, n) = PumpAffinityConstantsByTag(pumpTag)(n)
@@ -426,7 +426,7 @@ Partial Module AFTGraphFunctions
                             PumpWorkingDataByIndex(pumpTag).DP = CompressorDP(PumpWorkingDataByIndex(pumpTag).PumpIndex, FlowBeingSwept * PumpWorkingDataByIndex(pumpTag).FactorFlowToMDot, True, PumpWorkingDataByIndex(pumpTag).Speed, False, False, PumpWorkingDataByIndex(pumpTag).RhoLocal) * PumpWorkingDataByIndex(pumpTag).FactorDPFromPSID
                             If PumpWorkingDataByIndex(pumpTag).DP < 0 Then PumpWorkingDataByIndex(pumpTag).DP = 0 'This should not be required. Check for massive flow rates outside the design envelope if this ever fires.
                             UpstreamValue += PumpWorkingDataByIndex(pumpTag).DP
-                            JctObj(PumpWorkingDataByIndex(pumpTag).PumpIndex).JPump.PumpType = PumpTypeEnum._DesignFrictionGrowth
+                            JctObj(PumpWorkingDataByIndex(pumpTag).PumpIndex).JPump.PumpType = PumpTypeEnum.PumpTypeCurve
                         Next
 
                         '-- for series pumps, leave "as is"

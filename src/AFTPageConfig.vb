@@ -149,7 +149,7 @@ Friend Class AFTPageConfig
                 e.Graphics.DrawRectangle(pn, rect3)
         End Select
     End Sub
-    Public Sub DrawBox(rect As Rectangle, pn As Pen, e As Graphics, pageNum As Integer, maxPageNum As Integer, username As String)
+    Public Sub DrawBox(rect As Rectangle, pn As Pen, e As System.Drawing.Graphics, pageNum As Integer, maxPageNum As Integer, username As String)
         Dim graphleft As RectangleF
         Dim modleft As RectangleF
         Dim Picleft As RectangleF

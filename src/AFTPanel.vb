@@ -65,7 +65,7 @@ Public Class AFTPanel
         Set(ByVal Value As ToolStripTextDirection)
             ' The size is computed from Text and Font as they are at this moment, so set both
             ' before Orientation or the panel will not fit the caption.
-            Dim g As Graphics = Me.CreateGraphics()
+            Dim g As System.Drawing.Graphics = Me.CreateGraphics()
             Dim sf As SizeF
             sf = g.MeasureString(Me.Text, Me.Font)
 

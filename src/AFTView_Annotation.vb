@@ -386,7 +386,7 @@ Friend Class AFTView_Annotation
 		MyBase.DoResize(view, origRect, newPoint, whichHandle, evttype, min, max)
 	End Sub
 	Dim br As TextureBrush
-	Public Overrides Sub Paint(g As Graphics, view As GoView)
+	Public Overrides Sub Paint(g As System.Drawing.Graphics, view As GoView)
 
 		MyBase.Paint(g, view)
 

@@ -158,7 +158,7 @@ Class AFTView_BackgroundImage
         Return nResult
     End Function
 
-    Friend Sub DrawRoundedRectangle(ByVal objGraphics As Graphics, ByVal p As System.Drawing.Pen, ByVal m_intxAxis As Integer, ByVal m_intyAxis As Integer, ByVal m_intWidth As Integer, ByVal m_intHeight As Integer, ByVal m_diameter As Integer)
+    Friend Sub DrawRoundedRectangle(ByVal objGraphics As System.Drawing.Graphics, ByVal p As System.Drawing.Pen, ByVal m_intxAxis As Integer, ByVal m_intyAxis As Integer, ByVal m_intWidth As Integer, ByVal m_intHeight As Integer, ByVal m_diameter As Integer)
         Dim m_rectBoundingBox As New RectangleF(m_intxAxis, m_intyAxis, m_intWidth, m_intHeight)
         Dim m_rectangleArc As New RectangleF(m_rectBoundingBox.Location, New SizeF(m_diameter, m_diameter))
         ' Corners are drawn clockwise from the top-left, and each is joined to the next by a
@@ -182,7 +182,7 @@ Class AFTView_BackgroundImage
         m_intxAxis, m_intyAxis + m_intHeight - CInt(m_diameter / 2))
     End Sub
 
-    Friend Sub FillRoundedRectangle(ByVal objGraphics As Graphics, ByVal b As Brush, ByVal m_intxAxis As Integer, ByVal m_intyAxis As Integer, ByVal m_intWidth As Integer, ByVal m_intHeight As Integer, ByVal m_diameter As Integer)
+    Friend Sub FillRoundedRectangle(ByVal objGraphics As System.Drawing.Graphics, ByVal b As Brush, ByVal m_intxAxis As Integer, ByVal m_intyAxis As Integer, ByVal m_intWidth As Integer, ByVal m_intHeight As Integer, ByVal m_diameter As Integer)
 
         Dim m_rectBoundingBox As New RectangleF(m_intxAxis, m_intyAxis, m_intWidth, m_intHeight)
         Dim m_rectangleArc As New RectangleF(m_rectBoundingBox.Location, New SizeF(m_diameter, m_diameter))

@@ -539,12 +539,12 @@ Partial Class AS_GSCNumericalCtrlsUC
             CMB_DebugSeparator.Tag = Optimization_Mod.DOTCtrlEnum.DOTCtrlOPTDEBUG
 
             CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem( _
-                CommonNumbers.NearLong(.DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlGoals).ParamVal, True), True)
+                CommonNumbers.NearLong(.DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal, True), True)
             If CMB_GoalSeekingMethod.SelectedIndex < 0 Then
                 CMB_GoalSeekingMethod.SelectedItem = 0 'Default to Goal Seek Method
             End If
             CMB_SearchMethod.RENVEVIAListSetSelectedItem( _
-                CommonNumbers.NearLong(.DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlMethod).ParamVal, True), True)
+                CommonNumbers.NearLong(.DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal, True), True)
             If CMB_SearchMethod.SelectedIndex < 0 Then
                 CMB_SearchMethod.SelectedIndex = 0 'Default to Goal Seek Method
             End If
@@ -684,8 +684,8 @@ Partial Class AS_GSCNumericalCtrlsUC
                     .DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlGoalWeighting).ParamVal + 2
             End If
 
-            .DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlGoals).ParamVal = CMB_GoalSeekingMethod.RENVEVIAListSelectedValue
-            .DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlMethod).ParamVal = CMB_SearchMethod.RENVEVIAListSelectedValue
+            .DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal = CMB_GoalSeekingMethod.RENVEVIAListSelectedValue
+            .DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal = CMB_SearchMethod.RENVEVIAListSelectedValue
 
             'This value is adjusted ONLY if Goal Seeking Method == Gradient Method and User has set Beta
             .DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal = -1

@@ -367,7 +367,7 @@ Partial Class AS_SolutionMethodUC
         Dim solutionDataInfo As ComponentData.SolutionInfo
 
         Try
-            If ShowMessage("Setting the current advanced parameters as the default will erase all previous user default settings. Are you sure you want to change the user defaults?", DialogType.YesNo, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button2, Nothing, MessageBoxOptions.None) = Windows.Forms.DialogResult.No Then Exit Sub
+            If ShowMessage("Setting the current advanced parameters as the default will erase all previous user default settings. Are you sure you want to change the user defaults?", DialogType.YesNo, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then Exit Sub
             Cursor.Current = Cursors.WaitCursor
 
             solutionDataInfo = SolutionMethodData.bhm

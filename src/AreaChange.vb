@@ -374,7 +374,7 @@ Friend Class AreaChange
             ' The reduced base area types switch the pipe area lookup to the matching reduced
             ' variant, so that the pipe areas and the base area share one basis.
             Select Case BaseAreaType
-                Case BaseAreaTypeEnum.basetypeUpstreamPipeAreaReduced, BaseAreaTypeEnum.basetypeDownstreamPipeAreaReduced
+                Case BaseAreaTypeEnum.baseareaUpstreamReduced, BaseAreaTypeEnum.baseareaDownstreamReduced
                     Select Case diaChangeType
                         Case diaChangeEnum.diaInput
                             diaSolverReducedOrSolver = diaChangeEnum.diaInputReduced
@@ -484,21 +484,21 @@ Friend Class AreaChange
         If JIndex = 0 Then Exit Sub 'If data not integrated yet
 
         Select Case mvarBaseAreaType
-            Case BaseAreaTypeEnum.basetypeAreaFeetSq
+            Case BaseAreaTypeEnum.baseareaUserArea
                 'Area, sq. ft.
                 If UnitsExist(mvarBaseAreaUnits) Then _
                     NewBaseArea = mvarBaseAreaValue * Convert_To_Feet_Squared(mvarBaseAreaUnits)
-            Case BaseAreaTypeEnum.basetypeDiameter
+            Case BaseAreaTypeEnum.baseareaUserDiameter
                 'Area, diameter
                 If UnitsExist(mvarBaseAreaUnits) Then _
                     NewBaseArea = 3.1415927 / 4 * (mvarBaseAreaValue * Convert_To_Feet(mvarBaseAreaUnits)) ^ 2
-            Case BaseAreaTypeEnum.basetypeUpstreamPipeArea, BaseAreaTypeEnum.basetypeUpstreamPipeAreaReduced
+            Case BaseAreaTypeEnum.baseareaUpstream, BaseAreaTypeEnum.baseareaUpstreamReduced
                 PipeTag = System.Math.Abs(JctObj(JIndex).PipeNumber(1))
                 Pipe1Index = PipeIndexFromTag(PipeTag)
                 If Pipe1Index Then
-                    If mvarBaseAreaType = BaseAreaTypeEnum.basetypeUpstreamPipeArea Then
+                    If mvarBaseAreaType = BaseAreaTypeEnum.baseareaUpstream Then
                         NewBaseArea = PipeObj(Pipe1Index).Area(diaChangeEnum.diaSolver)
-                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.basetypeUpstreamPipeAreaReduced Then
+                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.baseareaUpstreamReduced Then
                         NewBaseArea = PipeObj(Pipe1Index).Area(diaChangeEnum.diaSolverReduced)
                     End If
                 End If
@@ -506,7 +506,7 @@ Friend Class AreaChange
                 ' hold 0 and "None" for them.
                 mvarBaseAreaValue = 0
                 mvarBaseAreaUnits = "None"
-            Case BaseAreaTypeEnum.basetypeDownstreamPipeArea, BaseAreaTypeEnum.basetypeDownstreamPipeAreaReduced
+            Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
                 ' When only one pipe is connected, the downstream base falls back to pipe 1.
                 If JctObj(JIndex).NumberOfPipes > 1 Then
                     PipeTag = System.Math.Abs(JctObj(JIndex).PipeNumber(2))   'Find the downstream (2) pipe
@@ -515,9 +515,9 @@ Friend Class AreaChange
                 End If
                 Pipe2Index = PipeIndexFromTag(PipeTag)
                 If Pipe2Index Then
-                    If mvarBaseAreaType = BaseAreaTypeEnum.basetypeDownstreamPipeArea Then
+                    If mvarBaseAreaType = BaseAreaTypeEnum.baseareaDownstream Then
                         NewBaseArea = PipeObj(Pipe2Index).Area(diaChangeEnum.diaSolver)
-                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.basetypeDownstreamPipeAreaReduced Then
+                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.baseareaDownstreamReduced Then
                         NewBaseArea = PipeObj(Pipe2Index).Area(diaChangeEnum.diaSolverReduced)
                     End If
                 End If
@@ -777,19 +777,19 @@ Friend Class AreaChange
                 End If
             Case jctachnglistItems.jctachnglistBaseArea
                 Select Case mvarBaseAreaType
-                    Case BaseAreaTypeEnum.basetypeAreaFeetSq
+                    Case BaseAreaTypeEnum.baseareaUserArea
                         ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & _
                             GetCustomDisplayUnit(1, mvarBaseAreaUnits).Trim())
-                    Case BaseAreaTypeEnum.basetypeDiameter
+                    Case BaseAreaTypeEnum.baseareaUserDiameter
                         ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & _
                             GetCustomDisplayUnit(1, mvarBaseAreaUnits).Trim())
-                    Case BaseAreaTypeEnum.basetypeUpstreamPipeArea
+                    Case BaseAreaTypeEnum.baseareaUpstream
                         ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
-                    Case BaseAreaTypeEnum.basetypeDownstreamPipeArea
+                    Case BaseAreaTypeEnum.baseareaDownstream
                         ClipSB.Append(vbTab & "Downstream Pipe" & vbTab)
-                    Case BaseAreaTypeEnum.basetypeUpstreamPipeAreaReduced
+                    Case BaseAreaTypeEnum.baseareaUpstreamReduced
                         ClipSB.Append(vbTab & "Upstream Pipe Reduced" & vbTab)
-                    Case BaseAreaTypeEnum.basetypeDownstreamPipeAreaReduced
+                    Case BaseAreaTypeEnum.baseareaDownstreamReduced
                         ClipSB.Append(vbTab & "Downstream Pipe Reduced" & vbTab)
                 End Select
             Case jctachnglistItems.jctachnglistCdA
@@ -854,19 +854,19 @@ Friend Class AreaChange
 
             Case jctachnglistItems.jctachnglistBaseArea
                 Select Case mvarBaseAreaType
-                    Case BaseAreaTypeEnum.basetypeAreaFeetSq
+                    Case BaseAreaTypeEnum.baseareaUserArea
                         GetMDParameterValue = ToSTR(mvarBaseAreaValue) & " " & _
                             GetCustomDisplayUnit(1, mvarBaseAreaUnits).Trim()
-                    Case BaseAreaTypeEnum.basetypeDiameter
+                    Case BaseAreaTypeEnum.baseareaUserDiameter
                         GetMDParameterValue = ToSTR(mvarBaseAreaValue) & " " & _
                             GetCustomDisplayUnit(1, mvarBaseAreaUnits).Trim()
-                    Case BaseAreaTypeEnum.basetypeUpstreamPipeArea
+                    Case BaseAreaTypeEnum.baseareaUpstream
                         GetMDParameterValue = "Upstream Pipe"
-                    Case BaseAreaTypeEnum.basetypeDownstreamPipeArea
+                    Case BaseAreaTypeEnum.baseareaDownstream
                         GetMDParameterValue = "Downstream Pipe"
-                    Case BaseAreaTypeEnum.basetypeUpstreamPipeAreaReduced
+                    Case BaseAreaTypeEnum.baseareaUpstreamReduced
                         GetMDParameterValue = "Upstream Pipe Reduced"
-                    Case BaseAreaTypeEnum.basetypeDownstreamPipeAreaReduced
+                    Case BaseAreaTypeEnum.baseareaDownstreamReduced
                         GetMDParameterValue = "Downstream Pipe Reduced"
                     Case Else
                 End Select
@@ -1052,7 +1052,7 @@ Friend Class AreaChange
         RestrictedAreaUnits = "None"
         ' The private fields are set directly so that CalcBaseArea does not run on the partially
         ' set defaults.
-        mvarBaseAreaType = BaseAreaTypeEnum.basetypeUpstreamPipeArea
+        mvarBaseAreaType = BaseAreaTypeEnum.baseareaUpstream
         mvarBaseAreaValue = 0
         mvarBaseAreaUnits = "None"
         mvarBaseAreaSqFt = 0
@@ -1153,18 +1153,18 @@ Friend Class AreaChange
             End If
         End If
         Select Case mvarBaseAreaType
-            Case BaseAreaTypeEnum.basetypeAreaFeetSq
+            Case BaseAreaTypeEnum.baseareaUserArea
                 Noneedit = AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits), 0, 107, "", False, "")
-            Case BaseAreaTypeEnum.basetypeDiameter
+            Case BaseAreaTypeEnum.baseareaUserDiameter
                 Noneedit = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits), 0, 107, "", False, "")
 
-            Case BaseAreaTypeEnum.basetypeUpstreamPipeArea
+            Case BaseAreaTypeEnum.baseareaUpstream
                 Noneedit = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, 107, "", False, "")
-            Case BaseAreaTypeEnum.basetypeDownstreamPipeArea
+            Case BaseAreaTypeEnum.baseareaDownstream
                 Noneedit = AddCheckBoxGridRow(GEGrid, "Base Area", "Downstream Pipe Area", 0, 107, "", False, "")
-            Case BaseAreaTypeEnum.basetypeUpstreamPipeAreaReduced
+            Case BaseAreaTypeEnum.baseareaUpstreamReduced
                 Noneedit = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area Reduced", 0, 107, "", False, "")
-            Case BaseAreaTypeEnum.basetypeDownstreamPipeAreaReduced
+            Case BaseAreaTypeEnum.baseareaDownstreamReduced
                 Noneedit = AddCheckBoxGridRow(GEGrid, "Base Area", "Downstream Pipe Area Reduced", 0, 107, "", False, "")
         End Select
         If UnitsExist(RestrictedAreaUnits) = True Then
@@ -1318,31 +1318,31 @@ Friend Class AreaChange
         End If
 
         'the below change is done to display the base area in global edit datagrid.
-        If mvarBaseAreaType >= BaseAreaTypeEnum.basetypeAreaFeetSq Or TypeFlag = TypePopUpType.datagridType Then
+        If mvarBaseAreaType >= BaseAreaTypeEnum.baseareaUserArea Or TypeFlag = TypePopUpType.datagridType Then
             I = I + 1
             RowData(I) = jctachnglistItems.jctachnglistBaseArea
             Select Case mvarBaseAreaType
-                Case BaseAreaTypeEnum.basetypeAreaFeetSq
+                Case BaseAreaTypeEnum.baseareaUserArea
                     ReturnString(I) = "Base Area= " _
                     & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits)
 
-                Case BaseAreaTypeEnum.basetypeDiameter
+                Case BaseAreaTypeEnum.baseareaUserDiameter
                     ReturnString(I) = "Base Diameter= " _
                     & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits)
 
-                Case BaseAreaTypeEnum.basetypeUpstreamPipeArea
+                Case BaseAreaTypeEnum.baseareaUpstream
                     If TypeFlag = TypePopUpType.datagridType Then
                         ReturnString(I) = "Base Area= " & "Upstream Pipe Area"
                     End If
-                Case BaseAreaTypeEnum.basetypeDownstreamPipeArea
+                Case BaseAreaTypeEnum.baseareaDownstream
                     If TypeFlag = TypePopUpType.datagridType Then
                         ReturnString(I) = "Base Area= " & "Downstream Pipe Area"
                     End If
-                Case BaseAreaTypeEnum.basetypeUpstreamPipeAreaReduced
+                Case BaseAreaTypeEnum.baseareaUpstreamReduced
                     If TypeFlag = TypePopUpType.datagridType Then
                         ReturnString(I) = "Base Area= " & "Upstream Pipe Area Reduced"
                     End If
-                Case BaseAreaTypeEnum.basetypeDownstreamPipeAreaReduced
+                Case BaseAreaTypeEnum.baseareaDownstreamReduced
                     If TypeFlag = TypePopUpType.datagridType Then
                         ReturnString(I) = "Base Area= " & "Downstream Pipe Area Reduced"
                     End If
@@ -1396,7 +1396,7 @@ Friend Class AreaChange
 
         ' Data is copied only from another area change junction. The base area is recomputed in
         ' either case.
-        If OtherJct.JctType = JunctionTypeEnum.jctAreaChange Then
+        If OtherJct.JctType = JunctionTypeEnum.AREA_CHANGE Then
             Dim OtherJctTypeObj As AreaChange
             OtherJctTypeObj = OtherJct.JAreaChange
             ACType = OtherJctTypeObj.ACType
@@ -1501,7 +1501,7 @@ Friend Class AreaChange
         End If
 
         'Check the base area value
-        If mvarBaseAreaType >= BaseAreaTypeEnum.basetypeAreaFeetSq Then
+        If mvarBaseAreaType >= BaseAreaTypeEnum.baseareaUserArea Then
             mvarNumPropDefs = mvarNumPropDefs + 1
             mvarPropDefString(mvarNumPropDefs) = "Base Area"
             ' A typed base area needs both a positive value and known units.
@@ -1630,7 +1630,7 @@ Friend Class AreaChange
 
     Private Sub Class_Initialize_Renamed()
         'Purpose: Set the default values of the class
-        JctTypeName = JunctionTypeText(JunctionTypeEnum.jctAreaChange)
+        JctTypeName = JunctionTypeText(JunctionTypeEnum.AREA_CHANGE)
         ' At most two pipes can connect to this junction type, matching the check in
         ' JctConnectionsOK.
         mvarMaxNumPipes = 2

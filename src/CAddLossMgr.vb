@@ -584,8 +584,8 @@ Friend Class CAddLossMgr
         If EXE_Mode Then On Error Resume Next
 
         iChar = StartPos
-        Call GetIntegerData(DataString, iChar, GlobalDeclarations.sepTypeEnum.sepComma, QtyTxt, 0)
-        Call GetIntegerData(DataString, iChar, GlobalDeclarations.sepTypeEnum.sepComma, RefNum, 0)
+        Call GetIntegerData(DataString, iChar, GlobalDeclarations.sepTypeEnum.SepTypeComma, QtyTxt, 0)
+        Call GetIntegerData(DataString, iChar, GlobalDeclarations.sepTypeEnum.SepTypeComma, RefNum, 0)
 
         LossIndex = GetAddLossIndex(RefNum)
         If LossIndex > 0 Then
@@ -699,7 +699,7 @@ Friend Class CAddLossMgr
 
         If EXE_Mode Then On Error Resume Next
 
-        SepType = GlobalDeclarations.sepTypeEnum.sepComma
+        SepType = GlobalDeclarations.sepTypeEnum.SepTypeComma
         EndChar = 1
         Call GetIntegerData(DataLine, EndChar, SepType, localID, 0)
         lLocalIndex = GetAddLossIndex(localID)

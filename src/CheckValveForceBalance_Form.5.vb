@@ -368,9 +368,9 @@ Partial Public Class CheckValveForceBalance_Form
         SetValveBitmaps()
 
         If CHK_SwingEnableCounterweight.Checked Then
-            GD = Graphics.FromImage(DiagBaseCW)
+            GD = System.Drawing.Graphics.FromImage(DiagBaseCW)
         Else
-            GD = Graphics.FromImage(DiagBase)
+            GD = System.Drawing.Graphics.FromImage(DiagBase)
         End If
 
         If OPT_SwingCheck.Checked And CHK_SwingIncludeSpring.Checked Then

@@ -23,24 +23,24 @@ Partial Friend Class CheckValve
         JNdx = System.Math.Abs(ParentJctIndex)
         If JNdx = 0 Then Exit Sub
         Select Case mvarBaseAreaType
-            Case BaseAreaTypeEnum.FixedArea
+            Case BaseAreaTypeEnum.baseareaUserArea
                 If CommonStrings.UnitsExist(mvarBaseAreaUnits) Then
                     NewVal = mvarBaseAreaValue * Units_Mod.Convert_To_Feet_Squared(mvarBaseAreaUnits)
                 End If
-            Case BaseAreaTypeEnum.iDiameter
+            Case BaseAreaTypeEnum.baseareaUserDiameter
                 If CommonStrings.UnitsExist(mvarBaseAreaUnits) Then
                     ' 0.785398175 is pi/4, so area = pi/4 * D^2 with D in feet; a 2 ft diameter
                     ' gives 3.14 sq ft.
                     NewVal = 0.785398175 * (mvarBaseAreaValue * Units_Mod.Convert_To_Feet(mvarBaseAreaUnits)) ^ 2
                 End If
 
-            Case BaseAreaTypeEnum.SolverDiameter, BaseAreaTypeEnum.SolverDiameterReduced
+            Case BaseAreaTypeEnum.baseareaUpstream, BaseAreaTypeEnum.baseareaUpstreamReduced
                 PipeNum = System.Math.Abs(JctObj(JNdx).PipeNumber(1))
                 PipeIndex = PipeIndexFromTag(PipeNum)
                 If PipeIndex <> 0 Then
-                    If mvarBaseAreaType = BaseAreaTypeEnum.SolverDiameter Then
+                    If mvarBaseAreaType = BaseAreaTypeEnum.baseareaUpstream Then
                         NewVal = PipeObj(PipeIndex).Area(diaChangeEnum.diaSolver)
-                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.SolverDiameterReduced Then
+                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.baseareaUpstreamReduced Then
                         NewVal = PipeObj(PipeIndex).Area(diaChangeEnum.diaSolverReduced)
                     End If
                 End If
@@ -49,7 +49,7 @@ Partial Friend Class CheckValve
                 mvarBaseAreaValue = 0.0#
                 mvarBaseAreaUnits = "None"
 
-            Case BaseAreaTypeEnum.SolverDiameterSmallest, BaseAreaTypeEnum.SolverDiameterSmallestReduced
+            Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
                 ' With more than one pipe, the second pipe's area is used; a dead end has only
                 ' pipe 1.
                 If JctObj(JNdx).NumberOfPipes > 1 Then
@@ -59,9 +59,9 @@ Partial Friend Class CheckValve
                 End If
                 PipeIndex = PipeIndexFromTag(PipeNum)
                 If PipeIndex <> 0 Then
-                    If mvarBaseAreaType = BaseAreaTypeEnum.SolverDiameterSmallest Then
+                    If mvarBaseAreaType = BaseAreaTypeEnum.baseareaDownstream Then
                         NewVal = PipeObj(PipeIndex).Area(diaChangeEnum.diaSolver)
-                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.SolverDiameterSmallestReduced Then
+                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.baseareaDownstreamReduced Then
                         NewVal = PipeObj(PipeIndex).Area(diaChangeEnum.diaSolverReduced)
                     End If
                 End If

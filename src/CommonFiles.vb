@@ -627,8 +627,8 @@ ErrorHandler:
             iTargetStart = ICommon
             iSourceStart = ISourceCommon
             TermsMatch = False
-            GetStringData(TargetPath, ICommon, sepTypeEnum.sepNormal, TargetTerm, TargetLen, True)
-            GetStringData(RootPath, ISourceCommon, sepTypeEnum.sepNormal, RootTerm, RootLen, True)
+            GetStringData(TargetPath, ICommon, sepTypeEnum.septypeBackSlash, TargetTerm, TargetLen, True)
+            GetStringData(RootPath, ISourceCommon, sepTypeEnum.septypeBackSlash, RootTerm, RootLen, True)
 
             If TargetLen = 1 And RootLen = 1 Then
                 ' both are at the ends of their strings.
@@ -670,7 +670,7 @@ ErrorHandler:
 
         ResultPath = ""
         While ISourceCommon < RootPath.Length
-            GetStringData(RootPath, ISourceCommon, sepTypeEnum.sepNormal, RootTerm, RootLen, True)
+            GetStringData(RootPath, ISourceCommon, sepTypeEnum.septypeBackSlash, RootTerm, RootLen, True)
             If RootLen = 0 Then
                 ' use .. as the directory UP syntax.
                 ResultPath = ResultPath & "..\"

@@ -226,7 +226,7 @@ Partial Module ComponentData
             For jj = 1 To IND
                 Family.UnitType(jj).AlternateUnit = Family.UnitType(jj).Name
                 Family.UnitType(jj).Source = UnitSourceEnum.UnitSourceUSCustomary
-                If Family.UnitType(jj).Status <> UnitStatusEnum.unitstatusNA Then Family.UnitType(jj).Status = UnitStatusEnum.unitstatusCommon
+                If Family.UnitType(jj).Status <> UnitStatusEnum.unitstatusUnavailable Then Family.UnitType(jj).Status = UnitStatusEnum.unitstatusActive
             Next
         Next
 

@@ -351,7 +351,7 @@ Partial Module ComponentData
                ' bit at that type's enum value in KCorrectForNonnewtonianJctsUsed. Here a bit
                ' counts only when GetBit returns exactly 1. The SortedSet orders the lines
                ' alphabetically by text, not by enum value, and would merge two identical lines.
-               For i = GlobalDeclarations.JunctionTypeEnum.BRANCH To GlobalDeclarations.JunctionTypeEnum.DUMMY_END_JUNCTION
+               For i = GlobalDeclarations.JunctionTypeEnum.BRANCH To GlobalDeclarations.JunctionTypeEnum.MaxJctType
                   JunctionStrings.Add(ComponentData.JunctionTypeText(CInt(i)) & " = " & If(CommonNumbers.GetBit(i, KCorrectForNonnewtonianJctsUsed) = 1, "Yes", "No"))
                Next
                For Each JctString In JunctionStrings

@@ -997,7 +997,7 @@ Partial Module ComponentData
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpControlPoint)
                 With JctObj.Item(ObjInfo.Index).JPump
                     'Control point set up is only available for variable speed pumps at this time.
-                    If (.PumpType = pumpTypeEnum.VariableSpeed And .ControlType > 0) Then
+                    If (.PumpType = pumpTypeEnum.PumpTypeCurve And .ControlType > 0) Then
                         ' The control value applies only to variable speed pumps with a
                         ' ControlType above 0. It is returned as a bare number with units "None".
                         ParamInfo.Value = CStr(.ControlValue)

@@ -241,7 +241,7 @@ Partial Friend Class CurveFit_Form
         Dim PNL_Enabled As Boolean = False
         Select Case mvarFormUsageType
             Case formusageEnum.formusagePump
-                If FlowType = CInt(flowtypeEnum.flowtypeVolumeFlowRate) Then
+                If FlowType = CInt(flowtypeEnum.TYPE_VOLFLOW) Then
                     PNL_Enabled = True
                 End If
                 If PressureType = CInt(pressuretypeEnum.pressuretypeHeadAsPressure) Then
@@ -255,7 +255,7 @@ Partial Friend Class CurveFit_Form
                     PNL_Enabled = True
                 End If
             Case formusageEnum.formusageNonPumpJct
-                If FlowType = CInt(flowtypeEnum.flowtypeVolumeFlowRate) Then
+                If FlowType = CInt(flowtypeEnum.TYPE_VOLFLOW) Then
                     PNL_Enabled = True
                 End If
                 If PressureType = CInt(pressuretypeEnum.pressuretypeHeadAsPressure) Then

@@ -44,7 +44,7 @@ Partial Friend Class CurveFit_Form
             ' This list of seven hex types is repeated for the column type, caption, unit family,
             ' header text and fit item below. All copies must match, or the dialog mixes Overall U
             ' and Heat Rate settings.
-            Case HexEnum.HexTubeBundle, HexEnum.HexShellOneTubeTwoPass, HexEnum.HexShellTwoTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
+            Case HexEnum.HexTubeBundle, HexEnum.HexShellOnePassTubeTwoPass, HexEnum.HexShellTwoPassTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
                 mvarFormUsageType = formusageEnum.formusageHexOverallHeatTransferCoefficient
             Case Else
                 mvarFormUsageType = formusageEnum.formusageHexHeatRate
@@ -96,7 +96,7 @@ Partial Friend Class CurveFit_Form
 
         '==Col 2: Overall Heat Transfer Coefficient
         Select Case HexType
-            Case HexEnum.HexTubeBundle, HexEnum.HexShellOneTubeTwoPass, HexEnum.HexShellTwoTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
+            Case HexEnum.HexTubeBundle, HexEnum.HexShellOnePassTubeTwoPass, HexEnum.HexShellTwoPassTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
                 ColDataType(i) = colDataTypeEnum.colDataTypeOverallHeatTransferCoefficient
                 ColUnitFamily(i) = 17
             Case Else
@@ -158,7 +158,7 @@ Partial Friend Class CurveFit_Form
 
         'Make sure form caption is correct
         Select Case HexType
-            Case HexEnum.HexTubeBundle, HexEnum.HexShellOneTubeTwoPass, HexEnum.HexShellTwoTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
+            Case HexEnum.HexTubeBundle, HexEnum.HexShellOnePassTubeTwoPass, HexEnum.HexShellTwoPassTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
                 Me.Text = SourceForm.FormJctObj.SpecificJunctionType.JctTypeName & " Overall Heat Transfer Coefficient Curve Fit"
             Case Else
                 Me.Text = SourceForm.FormJctObj.SpecificJunctionType.JctTypeName & " Heat Rate Curve Fit"
@@ -228,7 +228,7 @@ Partial Friend Class CurveFit_Form
             '(note: For curve fit, we use curve fit
             i = 2
             Select Case HexType
-                Case HexEnum.HexTubeBundle, HexEnum.HexShellOneTubeTwoPass, HexEnum.HexShellTwoTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
+                Case HexEnum.HexTubeBundle, HexEnum.HexShellOnePassTubeTwoPass, HexEnum.HexShellTwoPassTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
                     'Overall HTC
                     GRD_Data.Cell(CellPropertySettings.flexcpText, 1, i) = "Overall U"
                     constline = .HeatRateCurveUnits
@@ -347,7 +347,7 @@ Partial Friend Class CurveFit_Form
 
         'This sets it up for hex's
         Select Case HexType
-            Case HexEnum.HexTubeBundle, HexEnum.HexShellOneTubeTwoPass, HexEnum.HexShellTwoTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
+            Case HexEnum.HexTubeBundle, HexEnum.HexShellOnePassTubeTwoPass, HexEnum.HexShellTwoPassTubeFourPass, HexEnum.HexSingleSmoothJacket, HexEnum.HexCoiledTubing, HexEnum.HexPlateAndFrame, HexEnum.HexShellTwoPassTubeFourPass
                 ItemSelectedToFitCurve(29) = True
             Case Else
 

@@ -44,7 +44,7 @@ Partial Module DBCustom_Mod
                 .IsPipeMatType = False
             End With
         End If
-        For FileLevelIt As DatabaseObject.dbsourcetypeEnum = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork To DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkRaw
+        For FileLevelIt As DatabaseObject.dbsourcetypeEnum = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork To DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser
             ' Levels run from Network upward and only those at or above ShowDBSourceLevel are
             ' read, so a lower level shows more libraries.
             If FileLevelIt >= ShowDBSourceLevel Then
@@ -149,7 +149,7 @@ ErrHand:
         Dim LibIndex As Integer
 
         NumEnergyCostDBs = 0
-        For FileLevelIt As DatabaseObject.dbsourcetypeEnum = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork To DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkRaw
+        For FileLevelIt As DatabaseObject.dbsourcetypeEnum = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork To DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser
             'Load main directory
             If FileLevelIt = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork Then AvailFileName = NetworkAvailDBFileName
             If FileLevelIt = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser Then AvailFileName = UserAvailDBFileName
@@ -226,7 +226,7 @@ ErrHand:
         Dim FoundItem As Integer
         Dim LibIndex As Integer
 
-        For FileLevelIt As DatabaseObject.dbsourcetypeEnum = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork To DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkRaw
+        For FileLevelIt As DatabaseObject.dbsourcetypeEnum = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork To DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser
             'Load main directory
             If FileLevelIt = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork Then AvailFileName = NetworkAvailDBFileName
             If FileLevelIt = DatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser Then AvailFileName = UserAvailDBFileName

@@ -31,7 +31,7 @@ Partial Module DBCustom_Mod
 		Dim TempCustomIndex As Integer
 		Dim i As Integer
 		
-		sep = sepTypeEnum.CommaSep
+		sep = sepTypeEnum.SepTypeComma
 		
 		TempDBFilename = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeUserData)
 		Fileoutput = FreeFile
@@ -442,7 +442,7 @@ SkipDBMergeCST:
 		Dim TempCustomIndex As Integer
 		Dim i As Integer
 		
-		sep = sepTypeEnum.CommaSep
+		sep = sepTypeEnum.SepTypeComma
 		
 		TempDBFilename = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeUserData)
 		Fileoutput = FreeFile
@@ -533,7 +533,7 @@ DoneReading:
 		Dim Dummy As Integer
 		Dim i As Integer
 		
-		sep = sepTypeEnum.CommaSep
+		sep = sepTypeEnum.SepTypeComma
 		
 		TempCustomIndex = GetCustomFluidIndex(FluidName)
 		' Returns without touching the file when the fluid is not in the in-memory list.

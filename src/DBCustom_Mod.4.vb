@@ -672,8 +672,8 @@ ErrLabel:
                                         .DBSourceNum = DBIndex
                                         ' Fluids from built-in or demo libraries are marked
                                         ' read-only. All others stay editable.
-                                        If DatabaseObj(DBIndex).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeProgramBuiltIn _
-                                            Or DatabaseObj(DBIndex).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeProgramDemo Then
+                                        If DatabaseObj(DBIndex).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal _
+                                            Or DatabaseObj(DBIndex).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat Then
                                             .FluidReadOnly = True
                                         Else
                                             .FluidReadOnly = False

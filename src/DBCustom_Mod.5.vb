@@ -531,7 +531,7 @@ ErrHandler:
 
 		' This info string is parsed by ParseDBInfo. It matches the user library string below
 		' except for the source type and the write privilege, which here is read-only.
-		TempMsg = "5," & ToSTR(DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTInternal) & ",1," & ToSTR(DatabaseObject.dbusagetypeEnum.dbusageEngineering) & ",1," & ToSTR((DatabaseObject.dbdbfieldEnum.dbdbfieldFluidDensity)) & ",1," & ToSTR((DatabaseObject.dbdbfieldEnum.dbdbfieldColebrook)) & ",1," & ToSTR(DatabaseObject.dbdbfieldEnum.dbdbfieldRelativeRoughness) & ",1"
+		TempMsg = "5," & ToSTR(DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal) & ",1," & ToSTR(DatabaseObject.dbusagetypeEnum.dbusageEngineering) & ",1," & ToSTR((DatabaseObject.dbdbfieldEnum.dbdbfieldFluidDensity)) & ",1," & ToSTR((DatabaseObject.dbdbfieldEnum.dbdbfieldColebrook)) & ",1," & ToSTR(DatabaseObject.dbdbfieldEnum.dbdbfieldRelativeRoughness) & ",1"
 		TempMsg = TempMsg & "," & GetDBName(DefInternalDBFile)
 		TempMsg = TempMsg & "," & ToSTR(1)
 		TempMsg = TempMsg & "," & ToSTR((DatabaseObject.dbwriteprivilegeEnum.dbwriteprivilegeReadOnly))

@@ -103,7 +103,7 @@ Partial Module DBCustom_Mod
 			Kill(FileName)
 			
 			' Only user-source databases are backed up after a change.
-			If DatabaseObj(DBIndex).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeUser Then
+			If DatabaseObj(DBIndex).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser Then
 				' create a backup
 				BackupFile(FilePathObj.pathtypeEnum.pathtypeUserData)
 				
@@ -625,7 +625,7 @@ ferror:
             ' kill temp file
             Kill(FileName)
 
-            If DatabaseObj(DBIndex).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeUser Then
+            If DatabaseObj(DBIndex).DBSourceType = DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser Then
                 ' create a backup
                 BackupFile(FilePathObj.pathtypeEnum.pathtypeUserData)
 

@@ -48,7 +48,7 @@ Partial Module DBCustom_Mod
 
             strTmp = LineInput(FN2)
             tSingle = 1
-            GetStringData(strTmp, tSingle, sepTypeEnum.NoSep, MatchString, ierr, True)
+            GetStringData(strTmp, tSingle, sepTypeEnum.septypeNone, MatchString, ierr, True)
 
             ' Option Compare Text makes this match case-insensitive, so "foam" and "Foam" are the
             ' same record.
@@ -137,7 +137,7 @@ DBError:
 
             strTmp = LineInput(FN2)
             tSingle = 1
-            GetStringData(strTmp, tSingle, sepTypeEnum.NoSep, MatchString, ierr, True)
+            GetStringData(strTmp, tSingle, sepTypeEnum.septypeNone, MatchString, ierr, True)
 
             ' Every record whose first field matches is dropped, compared without regard to case.
             If MatchString <> Insulationname Then

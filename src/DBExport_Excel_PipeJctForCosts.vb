@@ -268,7 +268,7 @@ Friend Class DBExport_PipeJctForCosts_Form
             Next
         Next
 
-        Dim graphic As Graphics = Me.CreateGraphics
+        Dim graphic As System.Drawing.Graphics = Me.CreateGraphics
 
         For ColIndex = 1 To (GRD_DisplayOrder.Cols - 1)
 

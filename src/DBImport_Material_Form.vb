@@ -125,13 +125,13 @@ Friend Class DBImport_Material_Form
 			If OK And (CSingle(Field(4), False, False) <= 0 Or Field(4) = Diameter_String) Then
 				NonpipeGeometry = ""
                 Select Case CMB_Geometry.RENVEVIAListSelectedValue
-                    Case PipeGeomEnum.Circular, PipeGeomEnum.NonCircularIrregularCoil
+                    Case PipeGeomEnum.pipeGeomCylindrical, PipeGeomEnum.pipeGeomHelical
                         NonpipeGeometry = "diameter"
-                    Case PipeGeomEnum.Rectangular
+                    Case PipeGeomEnum.pipeGeomRectangular
                         NonpipeGeometry = "duct width"
-                    Case PipeGeomEnum.Noncircular
+                    Case PipeGeomEnum.pipeGeomNonCylinder
                         NonpipeGeometry = "flow area"
-                    Case PipeGeomEnum.AnnularConduit
+                    Case PipeGeomEnum.pipeGeomAnnulus
                         NonpipeGeometry = "outer pipe ID"
                 End Select
 				
@@ -152,18 +152,18 @@ Friend Class DBImport_Material_Form
 			If OK And (CSingle(Field(5), False, False) <= 0 Or Field(5) = Diameter_String) Then
 				NonpipeGeometry = ""
                 Select Case CMB_Geometry.RENVEVIAListSelectedValue
-                    Case PipeGeomEnum.Circular
+                    Case PipeGeomEnum.pipeGeomCylindrical
                         ' For circular pipe a missing wall thickness is allowed, but a present
                         ' zero or negative one is rejected. For the other geometries field 5 is
                         ' required.
                         If Not (Field(5) = Diameter_String) Then NonpipeGeometry = "wall thickness"
-                    Case PipeGeomEnum.Rectangular
+                    Case PipeGeomEnum.pipeGeomRectangular
                         NonpipeGeometry = "duct height"
-                    Case PipeGeomEnum.Noncircular
+                    Case PipeGeomEnum.pipeGeomNonCylinder
                         NonpipeGeometry = "wetted perimeter"
-                    Case PipeGeomEnum.AnnularConduit
+                    Case PipeGeomEnum.pipeGeomAnnulus
                         NonpipeGeometry = "inner pipe OD"
-                    Case PipeGeomEnum.NonCircularIrregularCoil
+                    Case PipeGeomEnum.pipeGeomHelical
                         NonpipeGeometry = "coil diameter"
                 End Select
 				
@@ -196,15 +196,15 @@ Friend Class DBImport_Material_Form
 				Wall_Thickness = -1
 				EI_Units = CMB_WallThicknessUnits.Text
 				Select Case CMB_Geometry.RENVEVIAListSelectedValue
-					Case PipeGeomEnum.Circular
+					Case PipeGeomEnum.pipeGeomCylindrical
 						'circular
 						Diameter = CSingle(Field(4), False, False)
-					Case PipeGeomEnum.NonCircularIrregularCoil
+					Case PipeGeomEnum.pipeGeomHelical
 						'non-circular irregular coil
 						Diameter = CSingle(Field(4), False, False)
 						NonCylinder1 = CSingle(Field(5), False, False)
 						NonCylinder1Units = CMB_DiameterUnits.Text
-					Case PipeGeomEnum.Rectangular
+					Case PipeGeomEnum.pipeGeomRectangular
 						'duct geometry
 						NonCylinder1 = CSingle(Field(4), False, False)
 						NonCylinder2 = CSingle(Field(5), False, False)
@@ -213,7 +213,7 @@ Friend Class DBImport_Material_Form
 						' The hydraulic diameter comes back in feet and is converted to the
 						' diameter units. Example: a 2 ft by 1 ft duct gives 2*2*1/3 = 1.333 ft.
 						Diameter = Convert_From_Feet(CMB_DiameterUnits.Text) * CalcHydraulicDiameterFeet(NonCylinder1, NonCylinder1Units, NonCylinder2, NonCylinder2Units)
-					Case PipeGeomEnum.Noncircular
+					Case PipeGeomEnum.pipeGeomNonCylinder
 						'non-circular
 						NonCylinder1 = CSingle(Field(4), False, False)
 						NonCylinder2 = CSingle(Field(5), False, False)
@@ -222,7 +222,7 @@ Friend Class DBImport_Material_Form
 						' diameter units combo.
 						NonCylinder2Units = CMB_DiameterUnits.Text
 						Diameter = Convert_From_Feet(CMB_DiameterUnits.Text) * CalcHydraulicDiameterFeet(NonCylinder1, NonCylinder1Units, NonCylinder2, NonCylinder2Units)
-					Case PipeGeomEnum.AnnularConduit
+					Case PipeGeomEnum.pipeGeomAnnulus
 						'annular conduit
 						NonCylinder1 = CSingle(Field(4), False, False)
 						NonCylinder2 = CSingle(Field(5), False, False)
@@ -321,7 +321,7 @@ Friend Class DBImport_Material_Form
 		If Not String.IsNullOrEmpty(CStr(NonCylinder1)) And Not String.IsNullOrEmpty(CStr(NonCylinder2)) Then
 
 			Select Case CMB_Geometry.RENVEVIAListSelectedValue
-				Case PipeGeomEnum.AnnularConduit
+				Case PipeGeomEnum.pipeGeomAnnulus
 					'Ensure valid entry for annular conduit OD/ID
 					Dim annularIDFT As Single
 					Dim annularODFT As Single
@@ -332,7 +332,7 @@ Friend Class DBImport_Material_Form
 						' gap of 1 ft.
 						CalcHydraulicDiameterFeet = annularIDFT - annularODFT
 					End If
-				Case PipeGeomEnum.Noncircular
+				Case PipeGeomEnum.pipeGeomNonCylinder
 					Dim FlowAreaFT2 As Single
 					Dim WettedPerimeterFT As Single
 					'Flow area conversion
@@ -342,7 +342,7 @@ Friend Class DBImport_Material_Form
 					' ft.
 					CalcHydraulicDiameterFeet = 4 * FlowAreaFT2 / WettedPerimeterFT
 
-				Case PipeGeomEnum.Rectangular
+				Case PipeGeomEnum.pipeGeomRectangular
 					Dim DuctWidthFT As Single
 					Dim DuctHeightFT As Single
 					DuctWidthFT = Convert_To_Feet(NonCylinder1Units) * NonCylinder1
@@ -364,14 +364,14 @@ Friend Class DBImport_Material_Form
 		Error_String1 = "Pipe material must be in the following order, with all elements in the same row:" & vbNewLine
 
         Select Case CMB_Geometry.RENVEVIAListSelectedValue
-            Case PipeGeomEnum.Circular
+            Case PipeGeomEnum.pipeGeomCylindrical
                 Error_String1 = Error_String1 & vbNewLine & "1) Material Name"
                 Error_String1 = Error_String1 & vbNewLine & "2) Nominal Size"
                 Error_String1 = Error_String1 & vbNewLine & "3) Type, Class or Schedule"
                 Error_String1 = Error_String1 & vbNewLine & "4) Inner Diameter"
                 Error_String1 = Error_String1 & vbNewLine & "5) Wall Thickness (optional)"
                 LBL_DiameterUnits.Text = "&Pipe Diameter Units:"
-            Case PipeGeomEnum.Rectangular
+            Case PipeGeomEnum.pipeGeomRectangular
                 Error_String1 = Error_String1 & vbNewLine & "1) Material Name"
                 Error_String1 = Error_String1 & vbNewLine & "2) Nominal Size"
                 Error_String1 = Error_String1 & vbNewLine & "3) Type, Class or Schedule"
@@ -379,7 +379,7 @@ Friend Class DBImport_Material_Form
                 Error_String1 = Error_String1 & vbNewLine & "5) Duct Height"
                 Error_String1 = Error_String1 & vbNewLine & "6) Wall Thickness (optional)"
                 LBL_DiameterUnits.Text = "Duct Width Units:"
-            Case PipeGeomEnum.Noncircular
+            Case PipeGeomEnum.pipeGeomNonCylinder
                 Error_String1 = Error_String1 & vbNewLine & "1) Material Name"
                 Error_String1 = Error_String1 & vbNewLine & "2) Nominal Size"
                 Error_String1 = Error_String1 & vbNewLine & "3) Type, Class or Schedule"
@@ -389,7 +389,7 @@ Friend Class DBImport_Material_Form
                 LBL_DiameterUnits.Text = "Wetted Perimeter Units:"
                 LBL_NonCylinder1.Enabled = True
                 CMB_NonCylinder1Units.Enabled = True
-            Case PipeGeomEnum.AnnularConduit
+            Case PipeGeomEnum.pipeGeomAnnulus
 			Error_String1 = Error_String1 & vbNewLine & "1) Material Name"
 			Error_String1 = Error_String1 & vbNewLine & "2) Nominal Size"
 			Error_String1 = Error_String1 & vbNewLine & "3) Type, Class or Schedule"
@@ -397,7 +397,7 @@ Friend Class DBImport_Material_Form
 			Error_String1 = Error_String1 & vbNewLine & "5) Inner Pipe OD"
 			Error_String1 = Error_String1 & vbNewLine & "6) Wall Thickness (optional)"
 			LBL_DiameterUnits.Text = "&Pipe Diameter Units:"
-            Case PipeGeomEnum.NonCircularIrregularCoil
+            Case PipeGeomEnum.pipeGeomHelical
                 Error_String1 = Error_String1 & vbNewLine & "1) Material Name"
                 Error_String1 = Error_String1 & vbNewLine & "2) Nominal Size"
                 Error_String1 = Error_String1 & vbNewLine & "3) Type, Class or Schedule"
@@ -440,13 +440,13 @@ Friend Class DBImport_Material_Form
 			'separation type
 			With CMB_SeparationType
 				.BindStart()
-				.RENVEVIAListAdd("Comma", sepTypeEnum.Comma)
-				.RENVEVIAListAdd("Space", sepTypeEnum.Space)
-				.RENVEVIAListAdd("Tab", sepTypeEnum.Tab)
+				.RENVEVIAListAdd("Comma", sepTypeEnum.SepTypeComma)
+				.RENVEVIAListAdd("Space", sepTypeEnum.septypeBlank)
+				.RENVEVIAListAdd("Tab", sepTypeEnum.sepTypeTab)
 				.BindEnd()
                 ' If the Comma entry is not found, the index falls back to the Comma enum value.
-                .SelectedIndex = CMB_SeparationType.RENVEVIAListGetIndex(sepTypeEnum.Comma)
-                If .SelectedIndex < 0 Then .SelectedIndex = sepTypeEnum.Comma
+                .SelectedIndex = CMB_SeparationType.RENVEVIAListGetIndex(sepTypeEnum.SepTypeComma)
+                If .SelectedIndex < 0 Then .SelectedIndex = sepTypeEnum.SepTypeComma
             End With
 
             LoadPipeGeometries(CMB_Geometry)

@@ -391,7 +391,7 @@ Partial Friend Class DBManage_Material_Form
                 ' materials from any other library are listed only while the internal-library box
                 ' is checked.
                 Select Case ComponentData.DatabaseObj(.MSTSourceDBIndex).DBSourceType
-                    Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeABVPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
+                    Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                         ShowMaterial = True
                     Case Else
                         ShowMaterial = ShowInternal
@@ -487,7 +487,7 @@ Partial Friend Class DBManage_Material_Form
 
                     '11/15/07-Custom data could come from abv file, enable edit/delete if so
                     Select Case ComponentData.DatabaseObj(.FrictionSourceDBIndex(DataIndex)).DBSourceType
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeABVPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                         Case Else
                             AllowEdit = False
                     End Select
@@ -505,7 +505,7 @@ Partial Friend Class DBManage_Material_Form
 
                     '11/15/07-Custom data could come from abv file, enable edit/delete if so
                     Select Case ComponentData.DatabaseObj(.FrictionSourceDBIndex(DataIndex)).DBSourceType
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeABVPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                         Case Else
                             AllowEdit = False
                     End Select
@@ -526,7 +526,7 @@ Partial Friend Class DBManage_Material_Form
 
                     '11/15/07-Custom data could come from abv file, enable edit/delete if so
                     Select Case ComponentData.DatabaseObj(.FrictionSourceDBIndex(DataIndex)).DBSourceType
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeABVPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                         Case Else
                             AllowEdit = False
                     End Select
@@ -589,7 +589,7 @@ Partial Friend Class DBManage_Material_Form
 
                     '11/15/07-Custom data could come from abv file, enable edit/delete if so
                     Select Case ComponentData.DatabaseObj(.InsulationSourceDBIndex(DataIndex)).DBSourceType
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeABVPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                         Case Else
                             AllowEdit = False
                     End Select
@@ -606,7 +606,7 @@ Partial Friend Class DBManage_Material_Form
 
                     '11/15/07-Custom data could come from abv file, enable edit/delete if so
                     Select Case ComponentData.DatabaseObj(.InsulationSourceDBIndex(DataIndex)).DBSourceType
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeABVPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                         Case Else
                             AllowEdit = False
                     End Select
@@ -625,7 +625,7 @@ Partial Friend Class DBManage_Material_Form
 
                     '11/15/07-Custom data could come from abv file, enable edit/delete if so
                     Select Case ComponentData.DatabaseObj(.InsulationSourceDBIndex(DataIndex)).DBSourceType
-                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocal, DatabaseObject.dbsourcetypeEnum.dbsourcetypeABVPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
+                        Case DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser, DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat, DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
                         Case Else
                             AllowEdit = False
                     End Select

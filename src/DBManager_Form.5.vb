@@ -27,7 +27,7 @@ Partial Friend Class DBManager_Form
 
                 Case DatabaseObject.dbCategoryEnum.dbCategoryMain
 
-                    If .DBSourceType = DatabaseObject.dbSourceTypeEnum.dbSourceTypePipeMat Then
+                    If .DBSourceType = DatabaseObject.dbSourceTypeEnum.dbsourcetypeAFTPipeMat Then
 
                         nodx = CommonControls.AddNodeToTreeView(Me.TVW_ConnectedDB, PipeMatDBHeader, .FileName, .Description, CommonGraphicsBitmaps.PipeSection, Nothing)
                         ' The node tag holds the DatabaseObj index as text, which is how a clicked
@@ -39,8 +39,8 @@ Partial Friend Class DBManager_Form
 
                     Else
                         Select Case .DBSourceType
-                            Case DatabaseObject.dbSourceTypeEnum.dbSourceTypeLocalFile,
-                                 DatabaseObject.dbSourceTypeEnum.dbSourceTypePipeMat
+                            Case DatabaseObject.dbSourceTypeEnum.dbsourcetypeLocalUser,
+                                 DatabaseObject.dbSourceTypeEnum.dbsourcetypeAFTPipeMat
 
                                 nodx = TVW_ConnectedDB.Nodes.Add(.FileName, .Description, CommonGraphicsBitmaps.Database, CommonGraphicsBitmaps.Database)
 
@@ -73,7 +73,7 @@ Partial Friend Class DBManager_Form
                 Case DatabaseObject.dbCategoryEnum.dbCategorySub_Pressure,
                          DatabaseObject.dbCategoryEnum.dbCategorySub_Cost
                     Select Case .DBSourceType
-                        Case DatabaseObject.dbSourceTypeEnum.dbSourceTypeLocalFile
+                        Case DatabaseObject.dbSourceTypeEnum.dbsourcetypeLocalUser
                             ' Pressure and cost sub-databases are placed under their parent file's
                             ' node, and that parent is expanded so the new child is visible.
                             nodx = CommonControls.AddNodeToTreeView(Me.TVW_ConnectedDB, .DBParentFileName, .FileName, .Description, CommonGraphicsBitmaps.Pressure, Nothing)
@@ -107,7 +107,7 @@ Partial Friend Class DBManager_Form
 
                 Case DatabaseObject.dbCategoryEnum.dbCategorySub_InputSelary
                     Select Case .DBSourceType
-                        Case DatabaseObject.dbSourceTypeEnum.dbSourceTypeLocalFile
+                        Case DatabaseObject.dbSourceTypeEnum.dbsourcetypeLocalUser
                             nodx = TVW_ConnectedDB.Nodes.Add(.FileName, .Description, CommonGraphicsBitmaps.SalaryFile, CommonGraphicsBitmaps.SalaryFile)
 
                         Case DatabaseObject.dbSourceTypeEnum.dbSourceTypeLibrary
@@ -616,7 +616,7 @@ Partial Friend Class DBManager_Form
                 ConnectString = "0"
                 ConnectString = ConnectString & "," & "Current Model"
                 ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbCategoryEnum.dbCategoryMain)
-                ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbSourceTypeEnum.dbSourceTypeCurrentModel)
+                ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbSourceTypeEnum.dbsourcetypeModelFile)
                 ConnectString = ConnectString & "," & "None"
                 Call TempSourceDBObj.ParseDBInfo(ConnectString, ProjectPathName, False)
 
@@ -694,7 +694,7 @@ Partial Friend Class DBManager_Form
         ConnectString = "0"
         ConnectString = ConnectString & "," & Me.LBL_TargetDBTitle.Text.Trim
         ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbCategoryEnum.dbCategoryMain)
-        ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbSourceTypeEnum.dbSourceTypeLocalFile)
+        ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbSourceTypeEnum.dbsourcetypeLocalUser)
         ConnectString = ConnectString & "," & "None"
         Call TempTargetDBObj.ParseDBInfo(ConnectString, (LBL_TargetDBFileName.Text), False)
 

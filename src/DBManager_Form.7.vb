@@ -638,4 +638,159 @@ Partial Friend Class DBManager_Form
 		End With
 	End Sub
 
+	''' <summary>
+	''' Lists the available libraries from the library lists and the connected ones from the
+	''' model's database objects.
+	''' </summary>
+	Private Sub DBManager_Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+		If EXE_Mode Then On Error Resume Next
+		SetFonts(Me)
+		LoadAvailableEngDBs(DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, NumEngDBs, EngDBFilename, EngDBDescription, EngDBSourceType, EngDBIsPipeMatType)
+		LoadAvailableCostDBs(NumCostDBs, CostDBFilename, CostDBType, CostDBDescription, CostDBEngLinkFilename, CostDBEngLinkDesc, CostDBSourceType)
+		LoadAvailableEnergyCostDBs(DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, NumEnergyCostDBs, EnergyDBFilename, EnergyDBDescription, EnergyDBSourceType)
+		' Close transfers the temporary connection fields, so each database starts from its own.
+		For i As Integer = 1 To NumDatabases
+			DatabaseObj(i).InitTempFields()
+		Next
+		FillAvailableTrees()
+		LoadConnectedDB()
+		SetupGridsAndTables()
+		ClearSourceDBInfo()
+		ClearTargetDBInfo()
+		AvailableChanged = False
+		DataChangedFlag = False
+	End Sub
+
+	Private Sub BTN_Help_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
+		QuateBex(HelpEnum.Database_Manager).OpenHelpFile()
+	End Sub
+
+	''' <summary>
+	''' A node's key is its library file; connecting it is left to the Add button or a double click.
+	''' </summary>
+	Private Sub TVW_AvailableDB_NodeClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TVW_AvailableDB.NodeMouseClick
+		TVW_AvailableDB.SelectedNode = e.Node
+		LBL_FileName.Text = e.Node.Name
+	End Sub
+
+	Private Sub TVW_AvailableDB_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TVW_AvailableDB.NodeMouseDoubleClick
+		TVW_AvailableDB.SelectedNode = e.Node
+		BTN_AddConnection_Click(BTN_AddConnection, New System.EventArgs())
+	End Sub
+
+	''' <summary>
+	''' A connected node's Tag is its DatabaseObj index. Its sections are listed, checked where the
+	''' section is connected.
+	''' </summary>
+	Private Sub TVW_ConnectedDB_NodeClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TVW_ConnectedDB.NodeMouseClick
+		TVW_ConnectedDB.SelectedNode = e.Node
+		LST_ConnectedDB.BindStart()
+		LST_ConnectedDB.BindEnd()
+		BTN_DisconnectDB.Enabled = e.Node IsNot Nothing
+		If e.Node Is Nothing OrElse e.Node.Tag Is Nothing Then Exit Sub
+
+		With DatabaseObj(CInteger(e.Node.Tag, False))
+			LBL_FileName.Text = .FileName
+			SwitchFlag = True
+			.FillDBSections_List(LST_ConnectedDB, -2)
+			For i As Integer = 0 To LST_ConnectedDB.RENVEVIAList.Count - 1
+				LST_ConnectedDB.SetItemChecked(i, .GetTempField(LST_ConnectedDB.RENVEVIAList(i).Value) = DatabaseObject.dbFieldStatusEnum.dbFieldConnected)
+			Next
+			SwitchFlag = False
+		End With
+	End Sub
+
+	''' <summary>
+	''' Connects or disconnects the chosen section of the selected database, following its check.
+	''' </summary>
+	Private Sub LST_ConnectedDB_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_ConnectedDB.SelectedIndexChanged
+		If SwitchFlag Or LST_ConnectedDB.SelectedIndex < 0 Then Exit Sub
+		If TVW_ConnectedDB.SelectedNode Is Nothing OrElse TVW_ConnectedDB.SelectedNode.Tag Is Nothing Then Exit Sub
+		Dim Section As Integer = LST_ConnectedDB.RENVEVIAList(LST_ConnectedDB.SelectedIndex).Value
+		DatabaseObj(CInteger(TVW_ConnectedDB.SelectedNode.Tag, False)).SetTempField(Section, If(LST_ConnectedDB.GetItemChecked(LST_ConnectedDB.SelectedIndex), DatabaseObject.dbFieldStatusEnum.dbFieldConnected, DatabaseObject.dbFieldStatusEnum.dbFieldNotConnected))
+		DataChangedFlag = True
+	End Sub
+
+	''' <summary>
+	''' Drops the selected database from the connections, with the databases under it.
+	''' </summary>
+	Private Sub BTN_DisconnectDB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_DisconnectDB.Click
+		Dim Node As TreeNode = TVW_ConnectedDB.SelectedNode
+		If Node Is Nothing Then
+			ShowMessage("No database selected.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+			Exit Sub
+		End If
+		For Each Child As TreeNode In Node.Nodes
+			RemoveDatabaseObject(Child.Text)
+		Next
+		RemoveDatabaseObject(Node.Text)
+		Node.Remove()
+		LST_ConnectedDB.BindStart()
+		LST_ConnectedDB.BindEnd()
+		BTN_DisconnectDB.Enabled = False
+		DataChangedFlag = True
+	End Sub
+
+	Private Sub BTN_SetDefaults_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SetDefaults.Click
+		If ShowMessage("Setting the current database connections as the default will erase the previous user default connections. Are you sure you want to change the user defaults?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then Exit Sub
+		Write_INI_Database()
+	End Sub
+
+	''' <summary>
+	''' Puts back the connections stored as the user default.
+	''' </summary>
+	Private Sub BTN_UserDefaults_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_UserDefaults.Click
+		Read_INI_Database()
+		LoadConnectedDB()
+		DataChangedFlag = True
+	End Sub
+
+	''' <summary>
+	''' The target is a database file chosen by the user, which the items are copied or moved to.
+	''' </summary>
+	Private Sub BTN_SelectTargetDB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectTargetDB.Click
+		If DisplayOpenFileDialog("Select Target Database", "Database (*.dat)|*.dat|All (*.*)|*.*", ".dat", "*.dat", Me, Nothing) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+		LBL_TargetDBFileName.Text = FORMMDI.CMDialogOpen.FileName
+		LBL_TargetDBTitle.Text = GetDBName(LBL_TargetDBFileName.Text)
+		LoadTargetDBObj(False)
+		CheckAddEnable()
+	End Sub
+
+	''' <summary>
+	''' Lists the items of the chosen section. Section values above 200 are custom component
+	''' sections, as ChangeDBSectionItems reads them.
+	''' </summary>
+	Private Sub CMB_SourceSection_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMB_SourceSection.SelectedIndexChanged
+		If SwitchFlag Or CMB_SourceSection.SelectedIndex < 0 Or TempSourceDBObj Is Nothing Then Exit Sub
+		Dim SectionID As Integer = CMB_SourceSection.RENVEVIAListSelectedValue()
+		Dim ErrFlag As Integer
+		ListDBSectionItems(LST_SourceDBItems, TempSourceDBObj.FileName, 0, If(SectionID > 200, 2, SectionID), If(SectionID > 200, SectionID - 200, 0), NumSourceDBItems, SourceDBDataLine, SourceDBItemName, ErrFlag)
+		CheckAddEnable()
+	End Sub
+
+	Private Sub CMB_TargetSection_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMB_TargetSection.SelectedIndexChanged
+		If SwitchFlag Or CMB_TargetSection.SelectedIndex < 0 Or TempTargetDBObj Is Nothing Then Exit Sub
+		Dim SectionID As Integer = CMB_TargetSection.RENVEVIAListSelectedValue()
+		Dim ErrFlag As Integer
+		ListDBSectionItems(LST_TargetDBItems, TempTargetDBObj.FileName, 0, If(SectionID > 200, 2, SectionID), If(SectionID > 200, SectionID - 200, 0), NumTargetDBItems, TargetDBDataLine, TargetDBItemName, ErrFlag)
+		BTN_DeleteSection.Enabled = True
+		BTN_DeleteTargetItem.Enabled = False
+		CheckAddEnable()
+	End Sub
+
+	Private Sub LST_SourceDBItems_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_SourceDBItems.SelectedIndexChanged
+		CheckAddEnable()
+	End Sub
+
+	Private Sub LST_TargetDBItems_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_TargetDBItems.SelectedIndexChanged
+		BTN_DeleteTargetItem.Enabled = LST_TargetDBItems.SelectedItems.Count > 0
+	End Sub
+
+	''' <summary>
+	''' The edit page shows the copy and move state for the source and target now chosen.
+	''' </summary>
+	Private Sub TAB_Databases_SelectedPageChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TAB_Databases.SelectedPageChanged
+		If TAB_Databases.SelectedTabPage Is TAB_EditDatabase Then CheckAddEnable()
+	End Sub
+
 End Class

@@ -162,7 +162,7 @@ Friend Class DatabaseObject
 
         'Find scale table header
         Dim SectionPos As Integer = 1
-        Dim SepChar As sepTypeEnum = sepTypeEnum.SEP_COMMA_TYPE
+        Dim SepChar As sepTypeEnum = sepTypeEnum.SepTypeComma
         Dim ErrFlag As Integer
         Dim NumItems As Integer
         Dim ScanString As String
@@ -244,7 +244,7 @@ Friend Class DatabaseObject
     ''' Status of one section, indexed 1 to dbFieldLastField. An out-of-range read returns 0, the
     ''' same value as dbFieldNotConnected, and an out-of-range write is ignored.
     ''' </summary>
-    Friend Property DBField(ByVal Index As Integer) As Integer
+    Default Friend Property DBField(ByVal Index As Integer) As Integer
         Get
             If EXE_Mode Then On Error Resume Next
 
@@ -858,7 +858,7 @@ Friend Class DatabaseObject
         Dim ModelFileVersionNum As Integer
         Dim N As Integer
         Dim SectionPos As Integer = 0
-        Dim SepChar As sepTypeEnum = sepTypeEnum.SEP_COMMA_TYPE
+        Dim SepChar As sepTypeEnum = sepTypeEnum.SepTypeComma
         Dim TotalVar As Integer
         Dim FileField As Integer
         Dim ErrFlag As Integer

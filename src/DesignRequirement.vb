@@ -210,7 +210,7 @@ Friend Class DesignRequirement
         Dim ConstraintIndex As Integer
         Dim ALine As String
         Dim IDum As Integer
-        Dim SepType As GlobalDeclarations.sepTypeEnum = sepTypeEnum.ksepTypeComma
+        Dim SepType As GlobalDeclarations.sepTypeEnum = sepTypeEnum.SepTypeComma
         ALine = NewLineInput(FileNum)
         ' IDum is the shared read position, so each Get call continues after the previous field.
         ' The calls must stay in BuildData's order.

@@ -50,7 +50,7 @@ Friend Class DiagramTreeNode
     Friend Property DetailParentNodeHeight As Integer = 18
     Friend Property HeaderHeight As Integer = 22
 
-    Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Overloads Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         MyBase.Paint(g, view)
         g.CompositingQuality = CompositingQuality.HighQuality
         g.InterpolationMode = InterpolationMode.HighQualityBilinear

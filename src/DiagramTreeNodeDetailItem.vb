@@ -971,7 +971,7 @@ NextF:
     ''' Draw by specifying boundaries and drawing into those
     ''' </summary>
     ''' <param name="g"></param>
-    Public Sub DrawLinkText(ByRef g As Graphics)
+    Public Sub DrawLinkText(ByRef g As System.Drawing.Graphics)
         Dim leftString As String = DiagramTreeModule.GetTreeNodeTypeEnumNameString(ParentDiagramTreeNode.TreeNodeType) & ": "
         Dim rightString As String = ""
         ' Text from the last "(" on is dropped. For example, "Pump (A) (3)" shows as "Pump (A) ".
@@ -1005,7 +1005,7 @@ NextF:
     ''' and hWidth is the widest key measured in the first pass. Swapping or merging the passes
     ''' would misalign values on the rows drawn before the widest key.
     ''' </summary>
-    Public Sub DrawDetailText(ByRef g As Graphics, startY As Single)
+    Public Sub DrawDetailText(ByRef g As System.Drawing.Graphics, startY As Single)
         Dim y As Single = startY
         'Measure Keys
         For Each s As String In DetailStrings

@@ -19,7 +19,7 @@ Friend Class DiagramTreeNodeImageBase
         MyClass.Pen = Nothing
     End Sub
 
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         MyBase.Paint(g, view)
 
         If Image IsNot Nothing Then

@@ -281,9 +281,9 @@ Partial Friend Class ExcelExportManager
 						' row chose it from SourceObjectType. The parameter index is read from
 						' whichever manager is chosen.
 						Select Case JctObj(tmpCurJunction).JctType
-							Case Is = ComponentData.JunctionTypeEnum.JctTypePump
+							Case Is = JunctionTypeEnum.PUMP
 								tmpConstraintManager = PumpConstraints
-							Case Is = ComponentData.JunctionTypeEnum.JctTypeControlValve
+							Case Is = JunctionTypeEnum.CONTROL_VALVE
 								tmpConstraintManager = CVConstraints
 							Case Else
 								tmpConstraintManager = JctConstraints

@@ -341,7 +341,7 @@ Partial Friend Class ExcelExportManager_Form
 
             'Set drop down size
             If CMB_ComponentEditor.Items.Count > 0 Then
-                Dim g As Graphics = CMB_ComponentEditor.CreateGraphics
+                Dim g As System.Drawing.Graphics = CMB_ComponentEditor.CreateGraphics
                 CMB_ComponentEditor.DropDownWidth = 1
                 For Each objItem As Object In CMB_ComponentEditor.Items
                     Dim itemWidth As Integer = CInt(g.MeasureString(CStr(objItem), CMB_ComponentEditor.Font).Width)
@@ -385,7 +385,7 @@ Partial Friend Class ExcelExportManager_Form
 
                     ' Set drop down size
                     If CMB_Sheet.Items.Count > 0 Then
-                        Dim g As Graphics = CMB_Sheet.CreateGraphics
+                        Dim g As System.Drawing.Graphics = CMB_Sheet.CreateGraphics
                         CMB_Sheet.DropDownWidth = 1
                         For Each objItem As String In CMB_Sheet.Items
                             Dim itemWidth As Integer = CInt(g.MeasureString(objItem, CMB_Sheet.Font).Width)

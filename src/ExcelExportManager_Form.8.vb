@@ -142,7 +142,7 @@ Partial Friend Class ExcelExportManager_Form
                         'Do NOOP because we never have this one already
                     Case FORMOutput.GridTagJctOptimization
                         'Do NOOP because we never have this one already
-                    Case FORMOutput.GridTagJctConstraints(JunctionTypeEnum.N_A)
+                    Case FORMOutput.GridTagJctConstraints(JunctionTypeEnum.None)
                         SourceObjectType = objtypesEnum.objtypeSizingJctDesignReq
                     Case FORMOutput.GridTagJctConstraints(JunctionTypeEnum.PUMP)
                         SourceObjectType = objtypesEnum.objtypeSizingPumpDesignReq

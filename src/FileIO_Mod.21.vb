@@ -648,7 +648,7 @@ Partial Module FileIO_Mod
             With ChempakFolderBrowserDialog
                 ' Each pass starts the dialog at the currently stored Chempak path, not at the
                 ' folder just rejected.
-                .SelectedPath = PathObj(GlobalDeclarations.CurrentPathTypeEnum.ChempakFileLoc).CurrentPath
+                .SelectedPath = PathObj(CurrentPathTypeEnum.ChempakFileLoc).CurrentPath
                 .Description = "Chempak Data File Location"
 
                 If .ShowDialog() = DialogResult.OK Then
@@ -680,9 +680,9 @@ Partial Module FileIO_Mod
                     If PathNameFound Then
                         ' The new path is stored before FindPathToFile runs, so that call works
                         ' from the selected folder.
-                        PathObj(GlobalDeclarations.CurrentPathTypeEnum.ChempakFileLoc).FullPathString = PathString
+                        PathObj(CurrentPathTypeEnum.ChempakFileLoc).FullPathString = PathString
                         'Make the current path all the files fully qualified path)
-                        Dim statusCheck As Integer = PathObj(GlobalDeclarations.CurrentPathTypeEnum.ChempakFileLoc).FindPathToFile(CurrentPathTypeEnum.CurrentPath, False)
+                        Dim statusCheck As Integer = PathObj(CurrentPathTypeEnum.ChempakFileLoc).FindPathToFile(CurrentPathTypeEnum.CurrentPath, False)
 
                         'Make sure the file object has the path
                         'to load the new current folder settings

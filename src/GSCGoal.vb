@@ -596,7 +596,7 @@ Friend Class GSCGoal
                                         ' For a control valve with a special value, pressure goals
                                         ' request PdropCurrent and flow goals request
                                         ' VCoeffCurrent for that valve.
-                                        If JctObj(JctIndex).JctType = JunctionTypeEnum.ControlValve Then
+                                        If JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                                             'also this stuff gets messy with heat flux control, etc.
                                             Select Case ParameterType
                                                 Case ParameterTypeEnum.Pressure

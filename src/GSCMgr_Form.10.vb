@@ -151,7 +151,7 @@ Partial Class GSCMgr_Form
         ' Do not perform any events when the form is loading.
         If LoadFlag Then Exit Sub
         Dim ReqIndex, objtype, sortedtype As Integer
-        Dim g As Graphics
+        Dim g As System.Drawing.Graphics
         Dim ln As Integer
         Dim tmp_save As Cursor
         ' The wait cursor is shown while the lists are built, and the saved cursor is restored at

@@ -331,10 +331,10 @@ GSCForm_Load_ERROR:
       CHK_TextDebug.Tag = DOTCtrlEnum.DOTCtrlOPTDEBUG
       CMB_DebugSeparator.Tag = DOTCtrlEnum.DOTCtrlOPTDEBUG
 
-      CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(NearLong(.DOTCtrlData(DOTCtrlEnum.DOTCtrlGSM).ParamVal, True), True)
+      CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(NearLong(.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal, True), True)
       If CMB_GoalSeekingMethod.SelectedIndex < 0 Then CMB_GoalSeekingMethod.SelectedIndex = 0
 
-      CMB_SearchMethod.RENVEVIAListSetSelectedItem(NearLong(.DOTCtrlData(DOTCtrlEnum.DOTCtrlISM).ParamVal, True), True)
+      CMB_SearchMethod.RENVEVIAListSetSelectedItem(NearLong(.DOTCtrlData(DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal, True), True)
       If CMB_SearchMethod.SelectedIndex < 0 Then CMB_SearchMethod.SelectedIndex = 0
 
       If (CMB_GoalSeekingMethod.RENVEVIAListSelectedValue() = 1) Then
@@ -342,11 +342,11 @@ GSCForm_Load_ERROR:
         OPT_BetaUser.Checked = False
         ' A negative stored beta means automatic. Beta controls are set only for goal-seeking
         ' method 1 and are otherwise left as they were.
-        If .DOTCtrlData(DOTCtrlEnum.DOTCtrlBeta).ParamVal < 0.0 Then
+        If .DOTCtrlData(DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal < 0.0 Then
           OPT_BetaAuto.Checked = True
         Else
           OPT_BetaUser.Checked = True
-          TXT_BetaInitial.Text = .DOTCtrlData(DOTCtrlEnum.DOTCtrlBeta).ParamVal
+          TXT_BetaInitial.Text = .DOTCtrlData(DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal
         End If
 
       End If
@@ -449,14 +449,14 @@ GSCForm_Load_ERROR:
       End If
 
 
-      .DOTCtrlData(DOTCtrlEnum.DOTCtrlGSM).ParamVal = CMB_GoalSeekingMethod.RENVEVIAListSelectedValue()
-      .DOTCtrlData(DOTCtrlEnum.DOTCtrlISM).ParamVal = CMB_SearchMethod.RENVEVIAListSelectedValue()
+      .DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal = CMB_GoalSeekingMethod.RENVEVIAListSelectedValue()
+      .DOTCtrlData(DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal = CMB_SearchMethod.RENVEVIAListSelectedValue()
       ' -1 means automatic beta. It is reset here on every transfer and replaced only when
       ' goal-seeking method 1 is selected with the user option.
-      .DOTCtrlData(DOTCtrlEnum.DOTCtrlBeta).ParamVal = -1.0
+      .DOTCtrlData(DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal = -1.0
 
       If (CMB_GoalSeekingMethod.RENVEVIAListSelectedValue() = 1) And (OPT_BetaUser.Checked) Then
-        .DOTCtrlData(DOTCtrlEnum.DOTCtrlBeta).ParamVal = CDouble(TXT_BetaInitial.Text, False, False)
+        .DOTCtrlData(DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal = CDouble(TXT_BetaInitial.Text, False, False)
       End If
 
 

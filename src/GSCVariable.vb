@@ -204,7 +204,7 @@ ErrHandler:
         Dim OK As Integer
 		
         EndCharPosition = 1
-        SepType = sepTypeEnum.sepComma
+        SepType = sepTypeEnum.SepTypeComma
 		
         GetIntegerData(DataString, EndCharPosition, SepType, VariableID, OK)
         GetIntegerData(DataString, EndCharPosition, SepType, ObjectType, OK)
@@ -853,7 +853,7 @@ ErrHandler:
         Dim OK As Integer
 
         EndCharPosition = 1
-        SepType = sepTypeEnum.sepComma
+        SepType = sepTypeEnum.SepTypeComma
         GetIntegerData(ArchiveString, EndCharPosition, SepType, ID, OK)
         GetSingleData(ArchiveString, EndCharPosition, SepType, ID2, OK)
 

@@ -2521,6 +2521,7 @@ Friend Module GlobalDeclarations
     End Enum
 
     Friend Enum JunctionTypeEnum
+        None = 0 ' no junction type
         BRANCH = 1
         TANK = 2
         FLOW_KNOWN = 3

@@ -31,15 +31,15 @@ Partial Friend Class GraphData_Form
         With FORMGraph.GraphGrTransObj
             If .NumProfileFlowPaths < 1 Then Exit Sub
             ' The grid row number is used directly as the flow path index.
-            With .Item(eventArgs.Row)
+            With .ProfileFlowPaths(eventArgs.Row)
                 If .NumPipes > 1 Then
                     If (.PipeIndexFirst > 0) And (.PipeIndexLast > 0) Then
                         ' The two end pipes are listed with the lower tag first. Names are shown
                         ' only when both pipes have an index; otherwise the raw tags are shown.
                         If .PipeTagFirst < .PipeTagLast Then
-                            GRD_ProfilePipes.ComboList = PipeObj.Item(.PipeIndexFirst).NumberAndName + sep + PipeObj.Item(.PipeIndexLast).NumberAndName
+                            GRD_ProfilePipes.ComboList = PipeObj(.PipeIndexFirst).NumberAndName + sep + PipeObj(.PipeIndexLast).NumberAndName
                         Else
-                            GRD_ProfilePipes.ComboList = PipeObj.Item(.PipeIndexLast).NumberAndName + sep + PipeObj.Item(.PipeIndexFirst).NumberAndName
+                            GRD_ProfilePipes.ComboList = PipeObj(.PipeIndexLast).NumberAndName + sep + PipeObj(.PipeIndexFirst).NumberAndName
                         End If
                     Else
                         If .PipeTagFirst < .PipeTagLast Then
@@ -80,7 +80,7 @@ Partial Friend Class GraphData_Form
                         If (.PipeIndexFirst > 0) And (.PipeIndexLast > 0) Then
                             ' Option Compare Text makes this string match case-insensitive, so a
                             ' name typed in another case still counts as the last pipe.
-                            If PipeObj.Item(.PipeIndexLast).NumberAndName = GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col) Then
+                            If PipeObj(.PipeIndexLast).NumberAndName = GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col) Then
                                 ' Picking the last pipe in the first-pipe column reverses the
                                 ' path, so the chosen pipe becomes the first one.
                                 .ReverseObjects()
@@ -94,7 +94,7 @@ Partial Friend Class GraphData_Form
                         End If
                     Case 3
                         If .PipeIndexCommon > 0 Then
-                            If PipeObj.Item(.PipeIndexCommon).NumberAndName <> GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col) Then
+                            If PipeObj(.PipeIndexCommon).NumberAndName <> GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col) Then
                                 ' The common pipe is only ever moved to the other end of the path,
                                 ' first or last.
                                 If .PipeTagFirst = .PipeTagCommon Then
@@ -143,9 +143,9 @@ Partial Friend Class GraphData_Form
                 If .NumPipes > 1 Then
                     If (.PipeIndexFirst > 0) And (.PipeIndexLast > 0) Then
                         If .PipeTagFirst < .PipeTagLast Then
-                            GRD_GradelinePipes.ComboList = (PipeObj.Item(.PipeIndexFirst).NumberAndName + sep + PipeObj.Item(.PipeIndexLast).NumberAndName)
+                            GRD_GradelinePipes.ComboList = (PipeObj(.PipeIndexFirst).NumberAndName + sep + PipeObj(.PipeIndexLast).NumberAndName)
                         Else
-                            GRD_GradelinePipes.ComboList = (PipeObj.Item(.PipeIndexLast).NumberAndName + sep + PipeObj.Item(.PipeIndexFirst).NumberAndName)
+                            GRD_GradelinePipes.ComboList = (PipeObj(.PipeIndexLast).NumberAndName + sep + PipeObj(.PipeIndexFirst).NumberAndName)
                         End If
 
                     Else

@@ -292,9 +292,9 @@ Partial Class GraphData_Form
                                     ' name of the item they index.
                                     If FORMGraph.GraphGrTransObj.ProfileGroups(h) > 0 Then
                                         If (NumSetTitles(index2).Contains(Convert.ToChar(9))) Then
-                                            NumSetTitles(index2) = NumSetTitles(index2).Replace(Convert.ToChar(9), " - " & .Item(.ProfileGroups(h)).GroupName & Convert.ToChar(9))
+                                            NumSetTitles(index2) = NumSetTitles(index2).Replace(Convert.ToChar(9), " - " & .ProfileFlowPaths(.ProfileGroups(h)).GroupName & Convert.ToChar(9))
                                         Else
-                                            NumSetTitles(index2) = NumSetTitles(index2) & " - " & .Item(.ProfileGroups(h)).GroupName
+                                            NumSetTitles(index2) = NumSetTitles(index2) & " - " & .ProfileFlowPaths(.ProfileGroups(h)).GroupName
                                         End If
                                     End If
                                 End With

@@ -50,6 +50,8 @@ Partial Friend Class GraphData_Form : Inherits System.Windows.Forms.Form
         CommonControls.InitListControls(Me)
     End Sub
 
+    Dim bhp As Boolean 'set once the form is disposed
+
     'Form overrides dispose to clean up the component list.
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
         ' bhp is set only on the managed dispose path, not when the finalizer calls this with

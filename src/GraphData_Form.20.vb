@@ -439,7 +439,7 @@ Partial Friend Class GraphData_Form
                         ' want to check values only if the box is checked
                         If .GetItemChecked(ListIndex) = True Then
                             JIndexArray(arrayindex) = JctIndexFromTag(.Items(ListIndex).Value)
-                            If JctObj(JIndexArray(arrayindex)).JPump.PumpType <> PumpTypeEnum.TestData Or _
+                            If JctObj(JIndexArray(arrayindex)).JPump.PumpType <> PumpTypeEnum.PumpTypeCurve Or _
                                 JctObj(JIndexArray(arrayindex)).JPump.CurrentConfig = 0 Then
                                 CheckEfficiencyCurvesIdentical = False
                                 Exit Function
@@ -465,7 +465,7 @@ Partial Friend Class GraphData_Form
                                 CheckEfficiencyCurvesIdentical = False
                                 Exit Function
                             End If
-                            If JctObj(JIndexArray(arrayindex)).JPump.PumpType <> PumpTypeEnum.TestData Or _
+                            If JctObj(JIndexArray(arrayindex)).JPump.PumpType <> PumpTypeEnum.PumpTypeCurve Or _
                                 JctObj(JIndexArray(arrayindex)).JPump.CurrentConfig = 0 Then
                                 CheckEfficiencyCurvesIdentical = False
                                 Exit Function
@@ -510,7 +510,7 @@ Partial Friend Class GraphData_Form
                     With lst_PvSSinglePumps
                         JIndexArray(1) = JctIndexFromTag(.Items(.SelectedIndex).Value)
                     End With
-                    If JctObj(JIndexArray(1)).JPump.PumpType <> PumpTypeEnum.TestData Or _
+                    If JctObj(JIndexArray(1)).JPump.PumpType <> PumpTypeEnum.PumpTypeCurve Or _
                         JctObj(JIndexArray(1)).JPump.CurrentConfig = 0 Then
                         PumpCurvesExist = False
                     Else
@@ -536,7 +536,7 @@ Partial Friend Class GraphData_Form
                             ArrayIndex = ArrayIndex + 1
                             JIndexArray(ArrayIndex) = JctIndexFromTag(.Items(jindex).Value)
 
-                            If JctObj(JIndexArray(ArrayIndex)).JPump.PumpType <> PumpTypeEnum.TestData Or _
+                            If JctObj(JIndexArray(ArrayIndex)).JPump.PumpType <> PumpTypeEnum.PumpTypeCurve Or _
                                 JctObj(JIndexArray(ArrayIndex)).JPump.CurrentConfig = 0 Then
                                 PumpCurvesExist = False
                                 Exit Function

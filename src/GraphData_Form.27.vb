@@ -114,10 +114,10 @@ Partial Friend Class GraphData_Form
                         If item.Contains("^") Then
                             Dim group() As String = item.Split("^")
                             PumpData(GetPumpDataIndexFromJctTag(group(0))).GroupSelected = group(1)
-                            lst_PvSSinglePumps.RENVEVIAListSetSelectedItem(Val(group(0)), True)
+                            lst_PvSSinglePumps.RENVEVIAListSetSelectedItem(CInt(Val(group(0))), True)
                             If AddMultiPump Then SetMultiPumpItem(group(0))
                         Else
-                            lst_PvSSinglePumps.RENVEVIAListSetSelectedItem(Val(item), True)
+                            lst_PvSSinglePumps.RENVEVIAListSetSelectedItem(CInt(Val(item)), True)
                         End If
                     Next
 
@@ -138,13 +138,13 @@ Partial Friend Class GraphData_Form
                         If item.Contains("^") Then
                             Dim group() As String = item.Split("^")
                             PumpData(GetPumpDataIndexFromJctTag(group(0))).GroupSelected = group(1)
-                            Dim idx As Integer = chklst_PvSMultiplePumps.RENVEVIAListGetIndex(Val(group(0)))
+                            Dim idx As Integer = chklst_PvSMultiplePumps.RENVEVIAListGetIndex(CInt(Val(group(0))))
                             ' A tag not found in the checked list gives -1 and is skipped. The
                             ' group and multi-pump item are still set for it.
                             If idx > -1 Then chklst_PvSMultiplePumps.SetItemChecked(idx, True)
                             If AddMultiPump Then SetMultiPumpItem(group(0))
                         Else
-                            chklst_PvSMultiplePumps.SetItemChecked(chklst_PvSMultiplePumps.RENVEVIAListGetIndex(Val(item)), True)
+                            chklst_PvSMultiplePumps.SetItemChecked(chklst_PvSMultiplePumps.RENVEVIAListGetIndex(CInt(Val(item))), True)
                         End If
                     Next
 

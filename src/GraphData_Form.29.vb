@@ -688,7 +688,7 @@ Partial Class GraphData_Form
         ' only the remaining columns. The grid needs at least two columns or index 0 is missing.
         Dim ToolTip As String = "<TABLE cellpadding=4><TR><TD><strong>" & ToolTipData(0)(1) & "</strong></TD><TR><TD>"
         ToolTipData.RemoveAt(0)
-        ToolTip = ToolTip & CommonStrings.ToHTMLTable(ToolTipData) & "</TD></TR></TABLE>"
+        ToolTip = ToolTip & CommonStrings.ToHTMLTable(ToolTipData, "", "", "") & "</TD></TR></TABLE>"
 
         Return ToolTip
     End Function

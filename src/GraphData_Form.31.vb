@@ -451,7 +451,7 @@ Partial Friend Class GraphData_Form
             ' The manager's selected-scenario items are read 1-based, from 1 to
             ' NumberOfSelectedScenarios.
             For start = 1 To ComponentData.ScenarioMgr.NumberOfSelectedScenarios
-                ScenarioIDXsSelected(FormUsageType).Add(ComponentData.ScenarioMgr.Item(start))
+                ScenarioIDXsSelected(FormUsageType).Add(ComponentData.ScenarioMgr.SelectedScenarios(start))
             Next
         End If
 

@@ -127,7 +127,7 @@ Partial Class GraphData_Form
 
         ' Every requested tag needs a root node in tvw.tvw.Nodes with the same clTag value. If
         ' none matches, n stays Nothing and the GetValue reads below throw.
-        For Each tag In Inst.PumpCurveSetByTag.Keys
+        For Each tag As Integer In Inst.PumpCurveSetByTag.Keys
             'For each tag requested
             Dim set_ As AFTGraphFunctions.AFTGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = Inst.PumpCurveSetByTag(tag)
 

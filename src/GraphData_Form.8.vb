@@ -355,7 +355,7 @@ Partial Friend Class GraphData_Form
                     ' Here item Values index PipeProfileParameters. The unit type comes from that
                     ' entry's inlet pipe output parameter, not from the Value itself.
                     ProfParams = List1.Items.Item(.SelectedIndex).Value
-                    UnitType = PipeOutputParams(PipeProfileParameters.Item(ProfParams).InletPipeOutputType).UnitType
+                    UnitType = PipeOutputParams(PipeProfileParameters(ProfParams).InletPipeOutputType).UnitType
 
 
                     For i As Integer = 0 To .Items.Count - 1
@@ -363,7 +363,7 @@ Partial Friend Class GraphData_Form
                             'Do nothing.
                         ElseIf .GetSelected(i) = True Then
                             ProfParams = List1.Items.Item(i).Value
-                            If UnitType <> PipeOutputParams(PipeProfileParameters.Item(ProfParams).InletPipeOutputType).UnitType Then
+                            If UnitType <> PipeOutputParams(PipeProfileParameters(ProfParams).InletPipeOutputType).UnitType Then
                                 'Unselect that item and get a new Set up going.
                                 .SetSelected(i, False)
                                 Changed = True
@@ -438,14 +438,14 @@ Partial Friend Class GraphData_Form
                     ' checked item. GetItemChecked below is True for indeterminate items as well
                     ' as checked ones.
                     ProfParams = CInt(List1.CheckedItems.Item(List1.CheckedItems.Count - 1).Value)
-                    UnitType = PipeOutputParams(PipeProfileParameters.Item(ProfParams).InletPipeOutputType).UnitType
+                    UnitType = PipeOutputParams(PipeProfileParameters(ProfParams).InletPipeOutputType).UnitType
 
                     For i As Integer = 0 To .Items.Count - 1
                         If i = .SelectedIndex Then
                             'Do nothing.
                         ElseIf .GetItemChecked(i) = True Then
                             ProfParams = List1.Items.Item(i).Value
-                            If UnitType <> PipeOutputParams(PipeProfileParameters.Item(ProfParams).InletPipeOutputType).UnitType Then
+                            If UnitType <> PipeOutputParams(PipeProfileParameters(ProfParams).InletPipeOutputType).UnitType Then
                                 'Unselect that item and get a new Set up going.
                                 .SetItemChecked(i, False)
                                 Changed = True

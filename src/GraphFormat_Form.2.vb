@@ -166,7 +166,7 @@ Partial Friend Class GraphFormat_Form
                 FORMGraphChild.FormatStackedGraphs()
             End If
         Catch ex As Exception
-            Common_Mod.ShowMessage("Could not set Font Style for Graph", , MessageBoxIcon.Warning, Me)
+            Common_Mod.ShowMessage("Could not set Font Style for Graph", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
         End Try
 
     End Sub

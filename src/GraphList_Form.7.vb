@@ -29,12 +29,12 @@ Partial Friend Class GraphList_Form
                 Select Case CType(CInt(CType(e.Item, AFTBarItem).UserData), GraphData_Form.formusageEnum)
                     Case GraphData_Form.formusageEnum.formusageGraphProfile
                         DataGraphSet.GraphType = GraphData_Form.formusageEnum.formusageGraphProfile
-                        DataGraphSet.Parameters.Add(CType(e.Item, AFTBarItem).ImageIndex)
+                        DataGraphSet.Parameters.Add(e.Item.ImageIndex)
 
                         Dim mp As New GraphMultiParms
                         If FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeTransientWH Then
-                            strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupPIPE_TRANS_INFO, ComponentData.PipeTransOutputParams(CType(e.Item, AFTBarItem).ImageIndex).OutputCtrlName, "", "", "", "", "", "")
-                            mp.Y1 = CType(e.Item, AFTBarItem).ImageIndex
+                            strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupPIPE_TRANS_INFO, ComponentData.PipeTransOutputParams(e.Item.ImageIndex).OutputCtrlName, "", "", "", "", "", "")
+                            mp.Y1 = e.Item.ImageIndex
                             mp.Y1DesignAlerts = False
                             mp.Y1Maximum = True
                             mp.Y1Minimum = True
@@ -43,18 +43,18 @@ Partial Friend Class GraphList_Form
                             If CommonStrings.ToUpperAFT(strTitle).Contains("VAPOR") Then mp.Y1Minimum = False
                             mp.Y1Show = True
                             mp.Y1SteadyState = False
-                            mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ComponentData.PipeTransOutputParams(CType(e.Item, AFTBarItem).ImageIndex).UnitType)
+                            mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ComponentData.PipeTransOutputParams(e.Item.ImageIndex).UnitType)
                             DataGraphSet.Multiparams.Add(mp)
                             DataGraphSet.XUnits = ComponentData.ParameterData.PreferredUnits(0)
                         Else
-                            strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGRAPH_INFO, Graphics.PipeProfileParameters(CType(e.Item, AFTBarItem).ImageIndex).Description, "", "", "", "", "", "")
-                            mp.Y1 = CType(e.Item, AFTBarItem).ImageIndex
+                            strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGRAPH_INFO, Graphics.PipeProfileParameters(e.Item.ImageIndex).Description, "", "", "", "", "", "")
+                            mp.Y1 = e.Item.ImageIndex
                             mp.Y1DesignAlerts = False
                             mp.Y1Maximum = False
                             mp.Y1Minimum = False
                             mp.Y1Show = True
                             mp.Y1SteadyState = True
-                            Dim unittype As Integer = ComponentData.PipeOutputParams(Graphics.PipeProfileParameters(CType(e.Item, AFTBarItem).ImageIndex).InletPipeOutputType).UnitType
+                            Dim unittype As Integer = ComponentData.PipeOutputParams(Graphics.PipeProfileParameters(e.Item.ImageIndex).InletPipeOutputType).UnitType
                             ' A negative unit type means the parameter has no units, so Y1Units
                             ' stays unset.
                             If unittype >= 0 Then
@@ -81,22 +81,22 @@ Partial Friend Class GraphList_Form
 
                     Case GraphData_Form.formusageEnum.formusageTransientWHPipeData
                         DataGraphSet.GraphType = GraphData_Form.formusageEnum.formusageTransientWHPipeData
-                        DataGraphSet.Parameters.Add(CType(e.Item, AFTBarItem).ImageIndex)
+                        DataGraphSet.Parameters.Add(e.Item.ImageIndex)
 
                         Dim mp As New GraphMultiParms
                         If FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeTransientWH Then
-                            strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupPIPE_TRANS_INFO, ComponentData.PipeTransOutputParams(CType(e.Item, AFTBarItem).ImageIndex).OutputCtrlName, "", "", "", "", "", "")
-                            mp.Y1 = CType(e.Item, AFTBarItem).ImageIndex
+                            strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupPIPE_TRANS_INFO, ComponentData.PipeTransOutputParams(e.Item.ImageIndex).OutputCtrlName, "", "", "", "", "", "")
+                            mp.Y1 = e.Item.ImageIndex
                             mp.Y1DesignAlerts = False
                             mp.Y1Maximum = True
                             mp.Y1Minimum = True
                             mp.Y1Show = True
                             mp.Y1SteadyState = False
-                            If ComponentData.PipeTransOutputParams(CType(e.Item, AFTBarItem).ImageIndex).UnitType > -1 Then mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ComponentData.PipeTransOutputParams(CType(e.Item, AFTBarItem).ImageIndex).UnitType)
+                            If ComponentData.PipeTransOutputParams(e.Item.ImageIndex).UnitType > -1 Then mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ComponentData.PipeTransOutputParams(e.Item.ImageIndex).UnitType)
                             DataGraphSet.Multiparams.Add(mp)
                             DataGraphSet.XUnits = ComponentData.ParameterData.PreferredUnits(24)
                         Else
-                            strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGRAPH_INFO, Graphics.PipeProfileParameters(CType(e.Item, AFTBarItem).ImageIndex).Description, "", "", "", "", "", "")
+                            strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGRAPH_INFO, Graphics.PipeProfileParameters(e.Item.ImageIndex).Description, "", "", "", "", "", "")
                         End If
                         strTitle = "Transient Pipe - " & strTitle
 
@@ -138,13 +138,13 @@ Partial Friend Class GraphList_Form
 
                     Case GraphData_Form.formusageEnum.formusageTransientWHJctData
                         DataGraphSet.GraphType = GraphData_Form.formusageEnum.formusageTransientWHJctData
-                        DataGraphSet.Parameters.Add(CType(e.Item, AFTBarItem).ImageIndex)
+                        DataGraphSet.Parameters.Add(e.Item.ImageIndex)
 
 
-                        strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupJCT_TRANS_INFO, ComponentData.JctTransGraphOutputParams(CType(e.Item, AFTBarItem).ImageIndex).OutputCtrlName, "", "", "", "", "", "")
+                        strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupJCT_TRANS_INFO, ComponentData.JctTransGraphOutputParams(e.Item.ImageIndex).OutputCtrlName, "", "", "", "", "", "")
                         strTitle = "Transient Junction - " & strTitle
                         Dim mp As New GraphMultiParms
-                        mp.Y1 = CType(e.Item, AFTBarItem).ImageIndex
+                        mp.Y1 = e.Item.ImageIndex
                         mp.Y1DesignAlerts = False
                         mp.Y1Maximum = True
                         mp.Y1Minimum = True
@@ -153,7 +153,7 @@ Partial Friend Class GraphList_Form
                         ' A failed unit lookup leaves the series with empty units instead of
                         ' aborting the graph.
                         Try
-                            mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ComponentData.JctTransGraphOutputParams(CType(e.Item, AFTBarItem).ImageIndex).UnitType)
+                            mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ComponentData.JctTransGraphOutputParams(e.Item.ImageIndex).UnitType)
                         Catch ex As Exception
                             mp.Y1Units = ""
                             mp.Y1UnitsDisplay = ""
@@ -170,19 +170,19 @@ Partial Friend Class GraphList_Form
                 FORMGraphData.LoadTransientTypes()
                 If CType(e.Item, AFTBarButtonItem).UserData = 100000 = True Then
                     DataGraphSet.GraphType = GraphData_Form.formusageEnum.formusageTransientXTSData
-                    DataGraphSet.Parameters.Add(CType(e.Item, AFTBarItem).ImageIndex)
+                    DataGraphSet.Parameters.Add(e.Item.ImageIndex)
                     FORMGraphData.cmb_XTSTypes.RENVEVIAListSetSelectedItem("Pipes", True)
                     DataGraphSet.PathType = FORMGraphData.cmb_XTSTypes.RENVEVIAListSelectedValue
 
                     Dim mp As New GraphMultiParms
-                    strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupPIPE_TRANS_INFO, ComponentData.PipeTransOutputParams(CType(e.Item, AFTBarItem).ImageIndex).OutputCtrlName, "", "", "", "", "", "")
-                    mp.Y1 = CType(e.Item, AFTBarItem).ImageIndex
+                    strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupPIPE_TRANS_INFO, ComponentData.PipeTransOutputParams(e.Item.ImageIndex).OutputCtrlName, "", "", "", "", "", "")
+                    mp.Y1 = e.Item.ImageIndex
                     mp.Y1DesignAlerts = False
                     mp.Y1Maximum = True
                     mp.Y1Minimum = True
                     mp.Y1Show = True
                     mp.Y1SteadyState = False
-                    mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ComponentData.PipeTransOutputParams(CType(e.Item, AFTBarItem).ImageIndex).UnitType)
+                    mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ComponentData.PipeTransOutputParams(e.Item.ImageIndex).UnitType)
                     DataGraphSet.Multiparams.Add(mp)
                     DataGraphSet.XUnits = ComponentData.ParameterData.PreferredUnits(24)
                     strTitle = "Transient Pipe - " & strTitle
@@ -198,7 +198,7 @@ Partial Friend Class GraphList_Form
                     ' only when UserData is above 100000 and is not exactly 100000.
                     Dim jctType As GlobalDeclarations.JunctionTypeEnum = CInt(CType(e.Item, AFTBarButtonItem).UserData - 110000)
                     DataGraphSet.GraphType = GraphData_Form.formusageEnum.formusageTransientXTSData
-                    DataGraphSet.Parameters.Add(CType(e.Item, AFTBarItem).ImageIndex)
+                    DataGraphSet.Parameters.Add(e.Item.ImageIndex)
 
                     Dim mp As New GraphMultiParms
                     Select Case jctType
@@ -232,7 +232,7 @@ Partial Friend Class GraphList_Form
                     ' just selected.
                     DataGraphSet.PathType = FORMGraphData.cmb_XTSTypes.RENVEVIAListSelectedValue
                     strTitle = GlobalDeclarations.LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupJCT_TRANS_INFO, ParamGroup(CType(e.Item, AFTBarButtonItem).ImageIndex).OutputCtrlName, "", "", "", "", "", "")
-                    mp.Y1 = CType(e.Item, AFTBarItem).ImageIndex
+                    mp.Y1 = e.Item.ImageIndex
                     mp.Y1DesignAlerts = False
                     mp.Y1Maximum = True
                     mp.Y1Minimum = True
@@ -240,9 +240,9 @@ Partial Friend Class GraphList_Form
                     mp.Y1SteadyState = False
                     ' Parameters without units leave Y1Units unset and do not change the Y units
                     ' list.
-                    If ParamGroup(CType(e.Item, AFTBarItem).ImageIndex).UsesUnits = True Then
-                        mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ParamGroup(CType(e.Item, AFTBarItem).ImageIndex).UnitType)
-                        FORMGraphData.cmb_XTSYUnits.RENVEVIAListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(ParamGroup(CType(e.Item, AFTBarItem).ImageIndex).UnitType), True)
+                    If ParamGroup(e.Item.ImageIndex).UsesUnits = True Then
+                        mp.Y1Units = ComponentData.ParameterData.PreferredUnits(ParamGroup(e.Item.ImageIndex).UnitType)
+                        FORMGraphData.cmb_XTSYUnits.RENVEVIAListSetSelectedItem(ComponentData.ParameterData.PreferredUnits(ParamGroup(e.Item.ImageIndex).UnitType), True)
                     End If
                     DataGraphSet.Multiparams.Add(mp)
                     DataGraphSet.XUnits = ComponentData.ParameterData.PreferredUnits(24)

@@ -407,12 +407,12 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
             End If
 
 
-            Dim gr As Graphics = Drawing.Graphics.FromImage(bmp)
+            Dim gr As System.Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
             ' The caption starts after seven slots, at x = 55.
             gr.DrawString(Caption, grdMulti.Font, Brushes.Black, 7 * figurewidth - 1, 2)
         Else
             If PlotType = CGraphDataSeries.PlotTypeEnum.none Then
-                Dim gr As Graphics = Drawing.Graphics.FromImage(bmp)
+                Dim gr As System.Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
                 gr.DrawString(Caption, grdMulti.Font, Brushes.Black, 2, 2)
 
                 ' The status text is placed 10 px past the measured caption width.
@@ -429,7 +429,7 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
 
             Else
                 ' With ShowColors off, series rows show only the caption, at x = 2.
-                Dim gr As Graphics = Drawing.Graphics.FromImage(bmp)
+                Dim gr As System.Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
                 gr.DrawString(Caption, grdMulti.Font, Brushes.Black, 2, 2)
             End If
 

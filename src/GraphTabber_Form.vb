@@ -327,7 +327,7 @@ Friend Class GraphTabber_Form
 
             gt1.Tab = doc
             gt1.Graph = gr1
-            For Each gr As Graph_UC In gt.Graphs.Values
+            For Each gr As Graph_UC In gt.Graphs
                 Dim gt_T As New GraphTabInfo
                 If gt.ActiveGraph Is gr And gti.Active Then
                     gt_T.Active = True
@@ -421,7 +421,7 @@ Friend Class GraphTabber_Form
             If doc.IsActive Then
                 ' Floating panels of the tiler are shown only for the active tab and hidden for
                 ' all others.
-                For Each dp As DevExpress.XtraBars.Docking.DockPanel In CType(doc.Control, GraphTiler_UC).DockManager1.Panels
+                For Each dp As DevExpress.XtraBars.Docking.DockPanel In CType(doc.Control, GraphTiler_UC).GraphTilerMainUC1.DockManager1.Panels
                     If dp.Dock = DevExpress.XtraBars.Docking.DockingStyle.Float Then
                         dp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
                     End If
@@ -429,7 +429,7 @@ Friend Class GraphTabber_Form
 
             Else
 
-                For Each dp As DevExpress.XtraBars.Docking.DockPanel In CType(doc.Control, GraphTiler_UC).DockManager1.Panels
+                For Each dp As DevExpress.XtraBars.Docking.DockPanel In CType(doc.Control, GraphTiler_UC).GraphTilerMainUC1.DockManager1.Panels
                     If dp.Dock = DevExpress.XtraBars.Docking.DockingStyle.Float Then
                         dp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
                     End If
@@ -478,10 +478,10 @@ Friend Class GraphTabber_Form
                     gt.GraphTilerMainUC1.DockManager1.ActivePanel = gt.GraphTilerMainUC1.Graph.DocPanel
                     Return True
                 End If
-                For Each gr As Graph_UC In gt.Graphs.Values
+                For Each gr As Graph_UC In gt.Graphs
                     If gr.GraphGraphset.Name = comparetext Then
                         TabbedView1.Controller.Activate(doc)
-                        gt.DockManager1.ActivePanel = gr.DocPanel
+                        gt.GraphTilerMainUC1.DockManager1.ActivePanel = gr.DocPanel
                         Return True
                     End If
                 Next
@@ -579,7 +579,7 @@ Friend Class GraphTabber_Form
                 ' Each tab has its own Try, so one failing tab does not stop the rest.
                 Try
                     If doc Is TabbedView1.ActiveDocument Then
-                        For Each dp As DevExpress.XtraBars.Docking.DockPanel In CType(doc.Control, GraphTiler_UC).DockManager1.Panels
+                        For Each dp As DevExpress.XtraBars.Docking.DockPanel In CType(doc.Control, GraphTiler_UC).GraphTilerMainUC1.DockManager1.Panels
                             If dp.Dock = DevExpress.XtraBars.Docking.DockingStyle.Float Then
                                 If dp.ControlContainer.Controls.Count = 0 Then
                                     dp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
@@ -595,7 +595,7 @@ Friend Class GraphTabber_Form
 
                     Else
 
-                        For Each dp As DevExpress.XtraBars.Docking.DockPanel In CType(doc.Control, GraphTiler_UC).DockManager1.Panels
+                        For Each dp As DevExpress.XtraBars.Docking.DockPanel In CType(doc.Control, GraphTiler_UC).GraphTilerMainUC1.DockManager1.Panels
                             If dp.Dock = DevExpress.XtraBars.Docking.DockingStyle.Float Then
                                 dp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
                             End If
@@ -849,7 +849,7 @@ Friend Class GraphTabber_Form
                     If gt.GraphTilerMainUC1.Graph.GraphGraphset.Name <> "" And gt.GraphTilerMainUC1.Graph.GraphGraphset.ChangedFormat Then
                         changed = True
                     Else
-                        For Each gr1 As Graph_UC In gt.Graphs.Values
+                        For Each gr1 As Graph_UC In gt.Graphs
 
                             If gr1.GraphGraphset.Name <> "" And gr1.GraphGraphset.ChangedFormat Then
                                 changed = True

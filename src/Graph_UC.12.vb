@@ -440,7 +440,7 @@ Partial Class Graph_UC
         ' copy these images into the larger image.
         Dim MergedImage As New Bitmap(Width, Height)
 
-        Dim g As Graphics = Graphics.FromImage(MergedImage)
+        Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(MergedImage)
         Dim sldBrush As SolidBrush = New SolidBrush(Color.White)
         g.FillRectangle(sldBrush, 0, 0, Width, Height)
 
@@ -633,7 +633,7 @@ Partial Class Graph_UC
             Dim aryStr As String() = lblError.Text.Split(vbCr)
             Dim nd As TreeNode
             Dim dict As New Dictionary(Of String, TreeNode)
-            For Each str In aryStr
+            For Each str As String In aryStr
                 If str.Trim = "" Then ' Agnore them
                 ElseIf str.Replace(vbLf, "").StartsWith(" ") Then
                     'Add this to the previous parent node

@@ -15,6 +15,10 @@ Partial Friend Class Graph_UC
     Friend Property GraphGrTransObj As GraphTransient
     Friend Property GraphsAll As List(Of Graph_UC)
     Friend Property GraphsToAnimate As List(Of Graph_UC)
+    ''' <summary>
+    ''' Set while this graph shows concatenated (special) animation data; the crosshair is then off.
+    ''' </summary>
+    Friend Property SpecialConcatMode As Boolean = False
 
 #End Region
 
@@ -43,6 +47,16 @@ Partial Friend Class Graph_UC
         TimeLabelShow = tb_gr_TimeShow.Checked
         CheckChanges()
     End Sub
+
+    ''' <summary>
+    ''' The header text without the time line: the text before the first line break.
+    ''' </summary>
+    Friend ReadOnly Property GraphHeaderNoTime() As String
+        Get
+            If GraphHeader.Text.Contains(vbCrLf) Then Return GraphHeader.Text.Substring(0, GraphHeader.Text.IndexOf(vbCrLf))
+            Return GraphHeader.Text
+        End Get
+    End Property
 
     <Bindable(True)> Friend Property GraphName As String
         Get

@@ -541,7 +541,7 @@ Partial Class Graph_UC
             CustomPaintEventArgs) Handles GRA_Data.CustomPaint
 
         ' Indicate that the selection is performed when dragging occurs.
-        Dim g As Graphics = e.Graphics
+        Dim g As System.Drawing.Graphics = e.Graphics
 
         If Not selectionRectangle.IsEmpty Then
 

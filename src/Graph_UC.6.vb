@@ -332,6 +332,25 @@ Partial Friend Class Graph_UC
     End Sub
 
     ''' <summary>
+    ''' Sets the font of one area: the header, the title of the X, Y or Y2 axis, or the legend.
+    ''' Other areas are ignored.
+    ''' </summary>
+    Friend Sub GraphSetFonts(ByVal area As GraphAreaEnum, ByVal font As System.Drawing.Font)
+        Select Case area
+            Case GraphAreaEnum.Header
+                GraphHeader.Font = font
+            Case GraphAreaEnum.XAxis
+                GraphAxisX.Title.Font = font
+            Case GraphAreaEnum.YAxis
+                GraphAxisY.Title.Font = font
+            Case GraphAreaEnum.YAxis2
+                If GraphAxisY2 Is Nothing Then Else GraphAxisY2.Title.Font = font
+            Case GraphAreaEnum.Legend
+                GRA_Data.Legend.Font = font
+        End Select
+    End Sub
+
+    ''' <summary>
     ''' Counts from 1 to 99 show that many minor ticks. Zero, negative or larger values hide minor
     ''' ticks and set the count to 1. Other areas are ignored.
     ''' </summary>

@@ -92,7 +92,7 @@ Partial Class GuideDirectionBubble_Form
     ''' </summary>
     Public Function checkheight() As Single
         Dim gp As New GraphicsPath()
-        Dim g As Graphics = lblDesc.CreateGraphics()
+        Dim g As System.Drawing.Graphics = lblDesc.CreateGraphics()
         Dim maxSize As Size = New Size(lblDesc.Width, 1000)
         Return TextRenderer.MeasureText(lblDesc.Text, lblDesc.Font, maxSize, TextFormatFlags.WordBreak).Height + lblDesc.Padding.Top + lblDesc.Padding.Bottom + 12
     End Function
@@ -114,7 +114,7 @@ Partial Class GuideDirectionBubble_Form
     ''' <summary>
     ''' The caller's SmoothingMode is put back afterwards.
     ''' </summary>
-    Friend Shared Sub FillRoundedRectangle(ByVal graphics As Graphics, ByVal rectangle As Rectangle, ByVal brush As Brush, ByVal radius As Integer)
+    Friend Shared Sub FillRoundedRectangle(ByVal graphics As System.Drawing.Graphics, ByVal rectangle As Rectangle, ByVal brush As Brush, ByVal radius As Integer)
         If graphics Is Nothing Then Throw New ArgumentNullException("graphics")
         Dim smooth As SmoothingMode = graphics.SmoothingMode
         graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
@@ -142,7 +142,7 @@ Partial Class GuideDirectionBubble_Form
         Return path
     End Function
 
-    Friend Shared Sub DrawRoundedRectangle(ByVal graphics As Graphics, ByVal rectangle As Rectangle, ByVal pen As Pen, ByVal radius As Integer)
+    Friend Shared Sub DrawRoundedRectangle(ByVal graphics As System.Drawing.Graphics, ByVal rectangle As Rectangle, ByVal pen As Pen, ByVal radius As Integer)
         If graphics Is Nothing Then Throw New ArgumentNullException("graphics")
         Dim smooth As SmoothingMode = graphics.SmoothingMode
         graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias

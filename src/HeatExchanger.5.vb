@@ -58,16 +58,16 @@ Partial Friend Class HeatExchanger
                         ' variable loss types produce.
                         ClipSB.Append(vbTab & vbTab & vbTab & vbTab)
                     Case GlobalDeclarations.LossTypeEnum.kVariable, GlobalDeclarations.LossTypeEnum.ResistanceCurve
-                        If FlowType = GlobalDeclarations.FlowTypeEnum.VolumeFlowRate Then
+                        If FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VOLFLOW Then
                             ClipSB.Append(vbTab & "Vol. Flow Rate")
                             ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.VolumetricFlow, FlowUnits).Trim)
-                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.MassFlowRate Then
+                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_MASSFLOW Then
                             ClipSB.Append(vbTab & "Mass Flow Rate")
                             ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.MassFlowRate, FlowUnits).Trim)
-                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.Velocity Then
+                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VELOCITY Then
                             ClipSB.Append(vbTab & "Velocity")
                             ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Velocity, FlowUnits).Trim)
-                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.ReynoldsFlow Then
+                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_REYNOLDS Then
                             ClipSB.Append(vbTab & "Reynolds No." & vbTab & "None")
                         End If
                         ' The second pair of cells holds the dependent quantity. K is

@@ -42,13 +42,13 @@ Partial Friend Class HeatExchanger
                         ' K gives "Flow: Reynolds No.", a line break, then "Loss: K". A FlowType
                         ' outside the four branches leaves "Flow: " with nothing after it.
                         Dim tempStr As String = "Flow: "
-                        If FlowType = GlobalDeclarations.FlowTypeEnum.ftVolume Then
+                        If FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VOLFLOW Then
                             tempStr &= "Vol. Flow Rate, " & GetCustomDisplayUnit(GlobalDeclarations.VOLUMETRIC_FLOW_UNITS, FlowUnits).Trim
-                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.ftMass Then
+                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_MASSFLOW Then
                             tempStr &= "Mass Flow Rate, " & GetCustomDisplayUnit(GlobalDeclarations.MASS_FLOW_UNITS, FlowUnits).Trim
-                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.ftVelocity Then
+                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VELOCITY Then
                             tempStr &= "Velocity, " & GetCustomDisplayUnit(GlobalDeclarations.VELOCITY_UNITS, FlowUnits).Trim
-                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.ftReynoldsNo Then
+                        ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_REYNOLDS Then
                             tempStr &= "Reynolds No."
                         End If
                         tempStr &= ControlChars.NewLine & "Loss: "
@@ -57,7 +57,7 @@ Partial Friend Class HeatExchanger
                         ElseIf LossType = GlobalDeclarations.LossTypeEnum.lsCurve Then
                             ' Curves given as head use the head unit list. All other pressure
                             ' types use the pressure unit list.
-                            If PressureType = GlobalDeclarations.PressureTypeEnum.ptHead Then
+                            If PressureType = GlobalDeclarations.PressureTypeEnum.TYPE_HGL Then
                                 tempStr = tempStr & "Head Loss, " & GetCustomDisplayUnit(GlobalDeclarations.MIN_HEAD_UNITS, PressureUnits).Trim
                             Else
                                 tempStr = tempStr & "Pressure Loss, " & GetCustomDisplayUnit(GlobalDeclarations.PRESSURE_UNITS, PressureUnits).Trim

@@ -402,21 +402,21 @@ Partial Friend Class HeatExchanger
         If JunctionID = 0 Then Exit Sub
 
         Select Case mvarBaseAreaType
-            Case BaseAreaTypeEnum.User
+            Case BaseAreaTypeEnum.baseareaUserArea
                 If UnitsExist(mvarBaseAreaUnits) Then AreaCur = mvarBaseAreaValue * Convert_To_Feet_Squared(mvarBaseAreaUnits)
-            Case BaseAreaTypeEnum.Diameter
+            Case BaseAreaTypeEnum.baseareaUserDiameter
                 ' Area of a circle from its diameter in feet. For example, 12 in becomes 1 ft,
                 ' which gives 0.7854 sq ft.
                 If UnitsExist(mvarBaseAreaUnits) Then AreaCur = (3.1415927 / 4) * (mvarBaseAreaValue * Convert_To_Feet(mvarBaseAreaUnits)) ^ 2
-            Case BaseAreaTypeEnum.PipeOne, BaseAreaTypeEnum.PipeOneRed
+            Case BaseAreaTypeEnum.baseareaUpstream, BaseAreaTypeEnum.baseareaUpstreamReduced
                 ' The sign of the pipe number is dropped before the tag lookup.
                 PipeID = System.Math.Abs(JctObj(JunctionID).PipeNumber(1))
                 PipeIndex = PipeIndexFromTag(PipeID)
                 ' A PipeIndex of 0 means the tag was not found. Any nonzero index counts as found.
                 If PipeIndex Then
-                    If mvarBaseAreaType = BaseAreaTypeEnum.PipeOne Then
+                    If mvarBaseAreaType = BaseAreaTypeEnum.baseareaUpstream Then
                         AreaCur = PipeObj(PipeIndex).Area(diaChangeEnum.diaSolver)
-                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.PipeOneRed Then
+                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.baseareaUpstreamReduced Then
                         AreaCur = PipeObj(PipeIndex).Area(diaChangeEnum.diaSolverReduced)
                     End If
                 End If
@@ -424,7 +424,7 @@ Partial Friend Class HeatExchanger
                 ' cleared. The fields are set directly to avoid re-entering CalcBaseArea.
                 mvarBaseAreaValue = 0
                 mvarBaseAreaUnits = "None"
-            Case BaseAreaTypeEnum.PipeTwo, BaseAreaTypeEnum.PipeTwoRed
+            Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
                 ' With only one pipe attached, the "pipe two" types fall back to pipe one.
                 If JctObj(JunctionID).NumberOfPipes > 1 Then
                     PipeID = System.Math.Abs(JctObj(JunctionID).PipeNumber(2))
@@ -433,9 +433,9 @@ Partial Friend Class HeatExchanger
                 End If
                 PipeIndex = PipeIndexFromTag(PipeID)
                 If PipeIndex Then
-                    If mvarBaseAreaType = BaseAreaTypeEnum.PipeTwo Then
+                    If mvarBaseAreaType = BaseAreaTypeEnum.baseareaDownstream Then
                         AreaCur = PipeObj(PipeIndex).Area(diaChangeEnum.diaSolver)
-                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.PipeTwoRed Then
+                    ElseIf mvarBaseAreaType = BaseAreaTypeEnum.baseareaDownstreamReduced Then
                         AreaCur = PipeObj(PipeIndex).Area(diaChangeEnum.diaSolverReduced)
                     End If
                 End If

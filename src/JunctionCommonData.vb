@@ -440,7 +440,7 @@ Partial Friend Class JunctionCommon
                 While Not SearchDone And Element < StrLenValue
                     Dim ptrData As String
                     Dim iDispose As Integer
-                    GetStringData(mvarCostTypeDBDesc(Index), Element, sepTypeEnum.Tab, ptrData, iDispose, True)
+                    GetStringData(mvarCostTypeDBDesc(Index), Element, sepTypeEnum.sepTypeTab, ptrData, iDispose, True)
                     If ptrData = Value Then SearchDone = True
                 End While
                 ' The list is tab-separated and holds no duplicates, and the first entry has

@@ -58,7 +58,7 @@ Module JunctionMorph_Mod
         For Indx As Integer = 1 To MaxJctIndex
             ' The SortedList keys on junction number, so two control valves with the same number
             ' would make Add throw.
-            If JctObj(Indx).JctType = GlobalDeclarations.JunctionTypeEnum.CONTROL Then
+            If JctObj(Indx).JctType = GlobalDeclarations.JunctionTypeEnum.CONTROL_VALVE Then
                 SelectedJcts.Add(JctObj(Indx).Number, Indx)
             End If
         Next

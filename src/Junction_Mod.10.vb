@@ -392,11 +392,11 @@ Partial Module Junction_Mod
                         FlowParameterText = "Reynolds Number"
                     Case UNUSED_INITIAL_FLOW_VALUE
                         FlowParameterText = "Flow Parameter"
-                    Case FlowTypeEnum.TYPE_SHEARRATE
+                    Case FlowTypeEnum.TYPE_8VD
                         FlowParameterText = "8V/D - Shear Rate"
-                    Case FlowTypeEnum.TYPE_MSTAR_DERIVED
+                    Case FlowTypeEnum.TYPE_MASSFLOW_CORRECTED
                         FlowParameterText = "Corrected Mass Flow"
-                    Case FlowTypeEnum.TYPE_MASSFLOWSTD
+                    Case FlowTypeEnum.TYPE_MASSFLOW_NONDIMENSIONAL
                         FlowParameterText = "Non-dimensional Mass Flow"
                 End Select
             Case 1
@@ -411,11 +411,11 @@ Partial Module Junction_Mod
                         FlowParameterText = "Re"
                     Case UNUSED_INITIAL_FLOW_VALUE
                         FlowParameterText = "Flow"
-                    Case FlowTypeEnum.TYPE_SHEARRATE
+                    Case FlowTypeEnum.TYPE_8VD
                         FlowParameterText = "8V/D"
-                    Case FlowTypeEnum.TYPE_MSTAR_DERIVED
+                    Case FlowTypeEnum.TYPE_MASSFLOW_CORRECTED
                         FlowParameterText = "m' "
-                    Case FlowTypeEnum.TYPE_MASSFLOWSTD
+                    Case FlowTypeEnum.TYPE_MASSFLOW_NONDIMENSIONAL
                         FlowParameterText = "m' "
                 End Select
             Case 2
@@ -430,11 +430,11 @@ Partial Module Junction_Mod
                         FlowParameterText = "Reynolds"
                     Case UNUSED_INITIAL_FLOW_VALUE
                         FlowParameterText = "Flow"
-                    Case FlowTypeEnum.TYPE_SHEARRATE
+                    Case FlowTypeEnum.TYPE_8VD
                         FlowParameterText = "8V/D - Shear Rate"
-                    Case FlowTypeEnum.TYPE_MSTAR_DERIVED
+                    Case FlowTypeEnum.TYPE_MASSFLOW_CORRECTED
                         FlowParameterText = "Mass - Corrected"
-                    Case FlowTypeEnum.TYPE_MASSFLOWSTD
+                    Case FlowTypeEnum.TYPE_MASSFLOW_NONDIMENSIONAL
                         FlowParameterText = "Mass - Non-dimensional"
                 End Select
         End Select
@@ -454,21 +454,21 @@ Partial Module Junction_Mod
             Select Case textType
                 Case 0
                     Select Case PressureType
-                        Case PressureTypeEnum.TYPE_HEAD
+                        Case PressureTypeEnum.TYPE_HGL
                             TempString = "Head"
                         Case PressureTypeEnum.TYPE_PRESSURE
                             TempString = "Pressure"
-                        Case PressureTypeEnum.TYPE_MECH_POWER
+                        Case PressureTypeEnum.TYPE_JM
                             TempString = "Jm"
-                        Case PressureTypeEnum.TYPE_HEADGRAD
+                        Case PressureTypeEnum.TYPE_HEAD_GRADIENT
                             TempString = "Head Gradient"
-                        Case PressureTypeEnum.TYPE_PRESSGRAD
+                        Case PressureTypeEnum.TYPE_PRESSURE_GRADIENT
                             TempString = "Pressure Gradient"
-                        Case PressureTypeEnum.TYPE_SHEAR_STRESS
+                        Case PressureTypeEnum.TYPE_SHEARSTRESS_TAU
                             TempString = "Tau - Shear Stress"
-                        Case PressureTypeEnum.TYPE_COMPRESSION
+                        Case PressureTypeEnum.TYPE_COMPRESSION_RATIO
                             TempString = "Compression Ratio"
-                        Case PressureTypeEnum.TYPE_PR_STAGNATION_OLD
+                        Case PressureTypeEnum.TYPE_COMPRESSOR_MAP
                             TempString = "Stagnation Pressure Ratio"
                     End Select
                     Select Case Direction
@@ -480,38 +480,38 @@ Partial Module Junction_Mod
                     End Select
                 Case 1
                     Select Case PressureType
-                        Case PressureTypeEnum.TYPE_HEAD
+                        Case PressureTypeEnum.TYPE_HGL
                             TempString = "dH"
                         Case PressureTypeEnum.TYPE_PRESSURE
                             TempString = "dP"
-                        Case PressureTypeEnum.TYPE_MECH_POWER
+                        Case PressureTypeEnum.TYPE_JM
                             TempString = "Jm"
-                        Case PressureTypeEnum.TYPE_HEADGRAD
+                        Case PressureTypeEnum.TYPE_HEAD_GRADIENT
                             TempString = "dH/dx"
-                        Case PressureTypeEnum.TYPE_PRESSGRAD
+                        Case PressureTypeEnum.TYPE_PRESSURE_GRADIENT
                             TempString = "dP/dx"
-                        Case PressureTypeEnum.TYPE_SHEAR_STRESS
+                        Case PressureTypeEnum.TYPE_SHEARSTRESS_TAU
                             TempString = "Tau"
-                        Case PressureTypeEnum.TYPE_COMPRESSION, PressureTypeEnum.TYPE_PR_STAGNATION_OLD
+                        Case PressureTypeEnum.TYPE_COMPRESSION_RATIO, PressureTypeEnum.TYPE_COMPRESSOR_MAP
                             TempString = "PR"
                     End Select
                 Case 2
                     Select Case PressureType
-                        Case PressureTypeEnum.TYPE_HEAD
+                        Case PressureTypeEnum.TYPE_HGL
                             TempString = "Head"
                         Case PressureTypeEnum.TYPE_PRESSURE
                             TempString = "Pressure"
-                        Case PressureTypeEnum.TYPE_MECH_POWER
+                        Case PressureTypeEnum.TYPE_JM
                             TempString = "Jm"
-                        Case PressureTypeEnum.TYPE_HEADGRAD
+                        Case PressureTypeEnum.TYPE_HEAD_GRADIENT
                             TempString = "Head Gradient"
-                        Case PressureTypeEnum.TYPE_PRESSGRAD
+                        Case PressureTypeEnum.TYPE_PRESSURE_GRADIENT
                             TempString = "Pressure Gradient"
-                        Case PressureTypeEnum.TYPE_SHEAR_STRESS
+                        Case PressureTypeEnum.TYPE_SHEARSTRESS_TAU
                             TempString = "Tau - Shear Stress"
-                        Case PressureTypeEnum.TYPE_COMPRESSION
+                        Case PressureTypeEnum.TYPE_COMPRESSION_RATIO
                             TempString = "Compression Ratio"
-                        Case PressureTypeEnum.TYPE_PR_STAGNATION_OLD
+                        Case PressureTypeEnum.TYPE_COMPRESSOR_MAP
                             TempString = "Stagnation PR"
                     End Select
             End Select
@@ -519,14 +519,14 @@ Partial Module Junction_Mod
             Select Case textType
                 Case 0
                     Select Case PressureType
-                        Case PressureTypeEnum.TYPE_HEAD
+                        Case PressureTypeEnum.TYPE_HGL
                             TempString = "Net Positive Suction Head Required"
                         Case PressureTypeEnum.TYPE_PRESSURE
                             TempString = "Net Positive Suction Pressure Required"
                     End Select
                 Case 1
                     Select Case PressureType
-                        Case PressureTypeEnum.TYPE_HEAD
+                        Case PressureTypeEnum.TYPE_HGL
                             TempString = "NPSHR"
                         Case PressureTypeEnum.TYPE_PRESSURE
                             TempString = "NPSPR"

@@ -57,7 +57,7 @@ Partial Module Junction_Mod
             .TextMatrix(0, 2) = "Loss Mult."
 
             Select Case LocalJctType
-                Case ComponentData.JunctionTypeEnum.jctValve, ComponentData.JunctionTypeEnum.jctControlValve
+                Case JunctionTypeEnum.VALVE, JunctionTypeEnum.CONTROL_VALVE
                     ' The Xt, FL and ID headers appear only when both IsCvType and ShowCvData are
                     ' set. Every other case labels columns 4 and 5 as CdA.
                     If IsCvType And ShowCvData Then
@@ -420,7 +420,7 @@ Partial Module Junction_Mod
                         'Check if the junction is a branch junction
 
                         'NOTE: This concept only applies to centrifugal pumps to date
-                        If JctObj(MidBranch).JctType = CodeBase.ComponentData.JunctionTypeEnum.jctBranch Then
+                        If JctObj(MidBranch).JctType = CodeBase.JunctionTypeEnum.BRANCH Then
                             BrJ = MidBranch
                             ' A branch with more than three pipes cannot be matched to inlet,
                             ' discharge link and bleed, so it is reported rather than scanned.

@@ -207,13 +207,13 @@ Partial Public Class LibraryBrowser_UC
     Private Sub AddCheckboxTypesToTreeView()
 
         Dim CheckStates As Bitmap() = New Bitmap(4) {}
-        Dim CheckGraphics As Graphics() = New Graphics(4) {}
+        Dim CheckGraphics As System.Drawing.Graphics() = New System.Drawing.Graphics(4) {}
 
         For indexCount As Integer = 0 To 4
 
             ' 16x16 matches the ImageList default size, so the bitmaps are not rescaled.
             CheckStates(indexCount) = New Bitmap(16, 16)
-            CheckGraphics(indexCount) = Graphics.FromImage(CheckStates(indexCount))
+            CheckGraphics(indexCount) = System.Drawing.Graphics.FromImage(CheckStates(indexCount))
 
         Next
 

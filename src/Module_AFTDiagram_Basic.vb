@@ -194,7 +194,7 @@ End Module
     ''' <summary>
     ''' Screen graphics used only to measure SCLabelText in Paint and ExpandPaintBounds.
     ''' </summary>
-    Private MeasureStringGraphics As Graphics = Graphics.FromHwnd(IntPtr.Zero)
+    Private MeasureStringGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(IntPtr.Zero)
     Public Sub New(Parent As AFTDiagramObject)
         ParentObj = Parent
         Me.Alignment = GoObject.MiddleLeft
@@ -323,7 +323,7 @@ End Module
 
     End Sub
 
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         ' Exceptions while drawing are swallowed, so a failed paint leaves the label partly or
         ' wholly undrawn without breaking the view's paint.
         Try
@@ -514,7 +514,7 @@ Class AFTDiagramHexLink
         End Sub
         Friend Property ParentAFTDiagramHexLink() As AFTDiagramHexLink
 
-        Public Overrides Sub Paint(g As Graphics, view As GoView)
+        Public Overrides Sub Paint(g As System.Drawing.Graphics, view As GoView)
 
         ' A link with a parent is drawn only while that parent is visible; one with no parent
         ' always draws.

@@ -89,10 +89,10 @@ Partial Module Optimization_Mod
         Dim ViolationMessage As List(Of String)
 
         Select Case ShowJctType
-            Case JunctionTypeEnum.JctTypePDECV
+            Case JunctionTypeEnum.CONTROL_VALVE
                 ConstraintMgr = CVConstraints
 
-            Case JunctionTypeEnum.JctTypePDEPump
+            Case JunctionTypeEnum.PUMP
                 ConstraintMgr = PumpConstraints
             Case Else
                 ConstraintMgr = JctConstraints

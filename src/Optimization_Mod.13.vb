@@ -109,7 +109,7 @@ Partial Module Optimization_Mod
         ' In EXE_Mode a failing statement is skipped and reading continues, so a bad line can
         ' leave a partly filled list instead of raising.
         If EXE_Mode Then On Error Resume Next
-        sepType = sepTypeEnum.sepComma
+        sepType = sepTypeEnum.SepTypeComma
         ModelFileRead_Mod.NEWReadNumberOfItems(FileNum, "Number Control Valve Lists", nLists, ErrNum, False)
         If ErrNum <> 0 Then Exit Sub
 

@@ -367,7 +367,7 @@ Partial Module Optimization_Mod
             (DefaultButtonFlag = Optimization_Mod.SizingParametersDefaultButtonEnum.None) Or
             (DefaultButtonFlag = Optimization_Mod.SizingParametersDefaultButtonEnum.GSC) Then
 
-            OptDataVariable.DOTCtrlData(DOTCtrlEnum.DOTCtrlIter).ParamVal = 100 ' Max number of iterations p.g2 (constraints, move limits, convergence) - hidden param
+            OptDataVariable.DOTCtrlData(DOTCtrlEnum.DOTCtrlITMAX).ParamVal = 100 ' Max number of iterations p.g2 (constraints, move limits, convergence) - hidden param
             OptDataVariable.DOTCtrlData(DOTCtrlEnum.DOTCtrlFDCH).ParamVal = 3 ' Significant digits for finite difference changes - hidden param
             ' For GSC, DelS and DelX are replaced by 1e-5 and 1e-6 in the last block.
             OptDataVariable.DOTCtrlData(DOTCtrlEnum.DOTCtrlDelS).ParamVal = 1.0E-03 ' DelS
@@ -451,7 +451,7 @@ Partial Module Optimization_Mod
         For PipeIndex = 1 To MaxPipeIndex
             If PipeObj(PipeIndex).IsPipeDiscreteOrDependent Then
                 If PipeObj(PipeIndex).LinkData <= 0 Then
-                    If PipeObj(PipeIndex).Geometry <> PipeGeomEnum.PipeGeomRect Then
+                    If PipeObj(PipeIndex).Geometry <> PipeGeomEnum.pipeGeomRectangular Then
                         NumDV = NumDV + 1
                     Else
                         SizeIndex = GetPipeSizeRangeNumber(PipeObj(PipeIndex).PipeSizeRangeName)

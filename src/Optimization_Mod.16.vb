@@ -284,7 +284,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctCV
+						Case JunctionTypeEnum.CHECK_VALVE
 							With JctObj(j).JCheckValve
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -300,7 +300,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctContVal
+						Case JunctionTypeEnum.CONTROL_VALVE
 							With JctObj(j).JControlValve
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -318,7 +318,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctFlowKnown
+						Case JunctionTypeEnum.FLOW_KNOWN
 							With JctObj(j).JFlowKnown
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -332,7 +332,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctGeneralComp
+						Case JunctionTypeEnum.GENCOMP
 							With JctObj(j).JGenComp
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -346,7 +346,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctHX
+						Case JunctionTypeEnum.HEAT_EXCH
 							With JctObj(j).JHeatExch
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -378,7 +378,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctOrifice
+						Case JunctionTypeEnum.ORIFICE
 							With JctObj(j).JOrifice
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -415,7 +415,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctPresKnown
+						Case JunctionTypeEnum.PRESSURE_KNOWN
 							With JctObj(j).JPresKnown
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -431,16 +431,16 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctPump
+						Case JunctionTypeEnum.PUMP
 							With JctObj(j).JPump
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
 										DesignVariableValue(NumDesignVariables) = .SpeedSolver
 										If DesignVariableLowerBound(NumDesignVariables) < 0 Then DesignVariableLowerBound(NumDesignVariables) = 0
 									Case 1
-										If .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeConst Then
+										If .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeVolFlow Then
 											DesignVariableValue(NumDesignVariables) = .PumpFlowSolver
-										ElseIf .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCompressor Then 
+										ElseIf .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCurve Then 
 											'set here, but used in JctCompressorSolve_Sub
 											.DesignFlowHead = .DesignFlowHead 'gets calculated if not entered
 											' Reads the volume after the self-assignment above, so
@@ -477,7 +477,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctReliefValve
+						Case JunctionTypeEnum.RELIEF_VALVE
 							With JctObj(j).JReliefValve
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -491,7 +491,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctTank
+						Case JunctionTypeEnum.TANK
 							With JctObj(j).JTank
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 1
@@ -505,7 +505,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctScreen
+						Case JunctionTypeEnum.SCREEN_LOSS
 							With JctObj(j).JScreen
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -522,7 +522,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctSpray
+						Case JunctionTypeEnum.SPRAY
 							With JctObj(j).JSpray
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -539,7 +539,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctThreeWayValve
+						Case JunctionTypeEnum.THREE_WAY_VALVE
 							With JctObj(j).JThreeWayValve
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -553,7 +553,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctValve
+						Case JunctionTypeEnum.VALVE
 							With JctObj(j).JValve
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
@@ -583,7 +583,7 @@ Partial Module Optimization_Mod
 										WriteLog()
 								End Select
 							End With
-						Case ComponentData.objtypesEnum.objtypeJctVenturi
+						Case JunctionTypeEnum.VENTURI
 							With JctObj(j).JVenturi
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0

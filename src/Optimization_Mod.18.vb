@@ -559,9 +559,9 @@ Partial Module Optimization_Mod
                                     Case 0 'Pump speed
                                         .SpeedSolver = ScaledDVValue
                                     Case 1 'Pump fluid flow
-                                        If .PumpType = PumpTypeEnum.ControlCurvePump Then
+                                        If .PumpType = PumpTypeEnum.PumpTypeVolFlow Then
                                             .PumpFlowSolver = ScaledDVValue
-                                        ElseIf .PumpType = PumpTypeEnum.CompressorPump Then
+                                        ElseIf .PumpType = PumpTypeEnum.PumpTypeCurve Then
                                             .CompressorDesignFlowVolSet(ScaledDVValue, diaChangeEnum.diaSolver)
                                         End If
                                     Case 5 'Pressure change

@@ -47,7 +47,7 @@ Partial Module Optimization_Mod
                         CostExists = False
 
                         'Make sure a cost type is selected
-                        If .NumObjectiveCostTypes <= 0 And (.OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelSizeCost Or .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelPerformSizing) Then  'Resizing, but no cost settings defined
+                        If .NumObjectiveCostTypes <= 0 And (.OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelContinous Or .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelDiscrete) Then  'Resizing, but no cost settings defined
                             Status(0) = False
                             ErrorMessage(0).Add("'Perform Sizing' is selected, but no costs have been included in the sizing objective.")
                         End If
@@ -62,7 +62,7 @@ Partial Module Optimization_Mod
                         ''They can either be from the objective cost list, or they can be from the cost report only list
 
 
-                        If .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelSizeCost Or .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelPerformSizing Then
+                        If .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelContinous Or .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelDiscrete Then
                             'Check the Objective cost list (this list is not included in Automated sizing runs
                             Dim LoopC1 As Integer
                             For LoopC1 = 1 To .NumObjectiveCostTypes
@@ -94,7 +94,7 @@ Partial Module Optimization_Mod
 
                         'Check both lists for a Recurring cost type (this is sufficient as the system adds in 
                         'recurring cost types automatically
-                        If .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelSizeCost Or .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelPerformSizing Then
+                        If .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelContinous Or .OptimizeLevel = GlobalDeclarations.optlevelEnum.optlevelDiscrete Then
                             Dim LoopC1 As Integer
                             For LoopC1 = 1 To .NumObjectiveCostTypes
                                 If .ObjectiveCostType(LoopC1) = optobjCostTypeEnum.optobjCostTypeMaintenance Then
@@ -219,7 +219,7 @@ Partial Module Optimization_Mod
 
 
         If IsAutomatedSizingUsedAny() Then
-            If ((OptimizationData.OptimizeLevel = optlevelEnum.optlevelPerformSizing) Or (OptimizationData.OptimizeLevel = optlevelEnum.optlevelSizeCost)) Then
+            If ((OptimizationData.OptimizeLevel = optlevelEnum.optlevelDiscrete) Or (OptimizationData.OptimizeLevel = optlevelEnum.optlevelContinous)) Then
                 ' An engineering objective accepts only pipes as sized objects. The monetary
                 ' branch also accepts junctions.
                 If (OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering) Then
@@ -319,13 +319,13 @@ Partial Module Optimization_Mod
 
         ' This check and those below are driven by OptimizationData alone, whether or not
         ' automated sizing is used.
-        If ((OptimizationData.OptimizeLevel = optlevelEnum.optlevelPerformSizing) Or (OptimizationData.OptimizeLevel = optlevelEnum.optlevelSizeCost)) Then
+        If ((OptimizationData.OptimizeLevel = optlevelEnum.optlevelDiscrete) Or (OptimizationData.OptimizeLevel = optlevelEnum.optlevelContinous)) Then
             'Check for a candidate set assignment for each pipe being sized
             For i = 1 To MaxPipeIndex
                 ' An empty name and "None" both mean no candidate set is assigned.
                 If PipeObj(i).PipeSizeRangeName = "" Or PipeObj(i).PipeSizeRangeName = "None" Then
                     ' Only pipes above the auto-size level need a candidate set.
-                    If PipeObj(i).OptimizeFlag > optlevelEnum.optlevelAutoSize Then
+                    If PipeObj(i).OptimizeFlag > optlevelEnum.optlevelCostInObjective Then
                         ErrorMessage(2).Add(PipeObj(i).NumberAndName(True, 1, False) & " is being sized, but has no candidate set assigned.")
                         Status(2) = False
                     ElseIf PipeObj(i).OptimizeFlag = GlobalDeclarations.optlevelEnum.optlevelCostReportOnly And PipeObj(i).NumCostDBsUsed = 0 Then
@@ -340,7 +340,7 @@ Partial Module Optimization_Mod
             Next
         End If
 
-        If (OptimizationData.OptimizeLevel = optlevelEnum.optlevelSizeCost) Or (OptimizationData.OptimizeLevel = optlevelEnum.optlevelPerformSizing) Then
+        If (OptimizationData.OptimizeLevel = optlevelEnum.optlevelContinous) Or (OptimizationData.OptimizeLevel = optlevelEnum.optlevelDiscrete) Then
             If (OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary) Then
 
                 ' Size ranges and pipe cost libraries are checked only for a monetary objective.

@@ -40,7 +40,7 @@ Partial Module Optimization_Mod
         ' then the GA values.
         FileInput = LineInput(FileNum)
         FileInput = FileInput.Trim
-        SepChar = GlobalDeclarations.sepTypeEnum.sepSpaceOneOrMore
+        SepChar = GlobalDeclarations.sepTypeEnum.septypeBlank
         ' TI starts at 1 and is shared by every GetStringData call below, so the fields must be
         ' read in the order they appear on the line.
         TI = 1

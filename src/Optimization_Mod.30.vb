@@ -312,7 +312,7 @@ Partial Module Optimization_Mod
                         ' objective can flag anything. For any other objective the list stays
                         ' empty and the function returns 0.
                         Select Case OptimizationData.ObjectiveCostType(1)
-                            Case optobjCostTypeEnum.optobjCostTypePipeWeight, optobjCostTypeEnum.optobjCostTypeFilledPipeWeight
+                            Case optobjCostTypeEnum.optobjCostTypePipeWeight, optobjCostTypeEnum.optobjCostTypePipeFluidWeight
                                 If UniquePipeSet(UniqueIndex).LbmMassPerFt <= 0 Then
                                     NoCostFlag = 1
                                     MissingText = "Material density to calculate weight."
@@ -356,7 +356,7 @@ Partial Module Optimization_Mod
                 UniqueIndex = PipeObj(PipeIndex).UniquePipeIndex
                 NoCostFlag = 0
                 Select Case OptimizationData.ObjectiveCostType(1)
-                    Case optobjCostTypeEnum.optobjCostTypePipeWeight, optobjCostTypeEnum.optobjCostTypeFilledPipeWeight
+                    Case optobjCostTypeEnum.optobjCostTypePipeWeight, optobjCostTypeEnum.optobjCostTypePipeFluidWeight
                         If UniquePipeSet(UniqueIndex).LbmMassPerFt <= 0 Then
                             NoCostFlag = 1
                             MissingText = "Material density to calculate weight."

@@ -84,7 +84,7 @@ Partial Module Optimization_Mod
             PipeObj(PipeIndex).ResetCostTypeAmounts(NumCostTypes, objtypesEnum.objtypePipe)
 
             'Check that pipe is being optimized
-            If PipeObj(PipeIndex).OptimizeFlag >= optlevelEnum.optlevelAnalyze Or (IncludeNonOptimized And PipeObj(PipeIndex).OptimizeFlag = optlevelEnum.optlevelCostReportOnly) Then
+            If PipeObj(PipeIndex).OptimizeFlag >= optlevelEnum.optlevelCostInObjective Or (IncludeNonOptimized And PipeObj(PipeIndex).OptimizeFlag = optlevelEnum.optlevelCostReportOnly) Then
 
                 'Get closest discrete pipe information
                 GetClosestDiscretePipe(PipeIndex, IUPipeScaleFactor(1), IUPipeScaleFactor(2), IUPipeIndex(1), IUPipeIndex(2), IUPipeScaleFactor(3), IUPipeScaleFactor(4), IUPipeIndex(3), IUPipeIndex(4), Not CalledFromDisplay)
@@ -132,7 +132,7 @@ Partial Module Optimization_Mod
                             ' size. Continue For skips the parallel pipe multiplier, which cannot
                             ' change a zero.
                             If PipeObj(PipeIndex).ZeroCostIfOptIsInitial And ObjUsesNewTypical Then
-                                If PipeObj(PipeIndex).OptimizeFlag >= optlevelEnum.optlevelAnalyze Then
+                                If PipeObj(PipeIndex).OptimizeFlag >= optlevelEnum.optlevelCostInObjective Then
                                     If PipeObj(PipeIndex).Size = UniquePipeSet(IUPipeIndex(1)).MaterialSize And PipeObj(PipeIndex).MaterialType = UniquePipeSet(IUPipeIndex(1)).MaterialType Then
                                         CostTypeValue = 0
                                         If UpdateObjectCosts Then
@@ -299,7 +299,7 @@ Partial Module Optimization_Mod
                             Next
                             If IsAutomatedSizingUsedAny() Then
                                 If PipeObj(PipeIndex).ZeroCostIfOptIsInitial Then
-                                    If PipeObj(PipeIndex).OptimizeFlag >= optlevelEnum.optlevelAnalyze Then
+                                    If PipeObj(PipeIndex).OptimizeFlag >= optlevelEnum.optlevelCostInObjective Then
                                         'cost is 0 if initial candidate and in selected file
                                         If CostTypes(J) = optobjCostTypeEnum.optobjCostTypeMaterial Or CostTypes(J) = optobjCostTypeEnum.optobjCostTypeInstallation Then
                                             'Change cost if material or installation and known cost exists
@@ -347,7 +347,7 @@ Partial Module Optimization_Mod
             JctObj(JctIndex).ResetCostTypeAmounts(NumCostTypes)
             ' Junctions are priced only for monetary data. With engineering data their amounts are
             ' reset and they add nothing to the total.
-            If (JctObj(JctIndex).JctOptimizationLevel >= optlevelEnum.optlevelAnalyze Or (IncludeNonOptimized And JctObj(JctIndex).JctOptimizationLevel = optlevelEnum.optlevelCostReportOnly)) And ParallelPipeDataType = optobjCategoryEnum.optobjCatMonetary Then
+            If (JctObj(JctIndex).JctOptimizationLevel >= optlevelEnum.optlevelCostInObjective Or (IncludeNonOptimized And JctObj(JctIndex).JctOptimizationLevel = optlevelEnum.optlevelCostReportOnly)) And ParallelPipeDataType = optobjCategoryEnum.optobjCatMonetary Then
                 With JctObj(JctIndex)
                     'Cost represents an intrinsic value to the object
                     JctCost = 0
@@ -737,7 +737,7 @@ SimulateCostAtNextTimeStep:
             ' This uses the same optimize test as the first pipe loop, limited to monetary data.
             ' The candidate indices and scales read below were therefore stored for this pipe
             ' earlier in this call.
-            If (PipeObj(PipeIndex).OptimizeFlag >= optlevelEnum.optlevelAnalyze Or (IncludeNonOptimized And PipeObj(PipeIndex).OptimizeFlag = optlevelEnum.optlevelCostReportOnly)) And ParallelPipeDataType = optobjCategoryEnum.optobjCatMonetary Then
+            If (PipeObj(PipeIndex).OptimizeFlag >= optlevelEnum.optlevelCostInObjective Or (IncludeNonOptimized And PipeObj(PipeIndex).OptimizeFlag = optlevelEnum.optlevelCostReportOnly)) And ParallelPipeDataType = optobjCategoryEnum.optobjCatMonetary Then
 
                 'Determine if an addl loss exists for this pipe
                 If Not AddnlLossExist(PipeIndex) Then

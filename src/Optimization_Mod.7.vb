@@ -457,7 +457,7 @@ Partial Module Optimization_Mod
 
         ErrCode = 0
         For JctIndex = 1 To GlobalDeclarations.MaxJctIndex
-            If GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.ControlValve Then
+            If GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                 With GlobalDeclarations.JctObj(JctIndex).JControlValve
                     ' Manual control valves, and valves with any special condition, are never
                     ' flagged.
@@ -551,7 +551,7 @@ Partial Module Optimization_Mod
         '9/7/04 Add check valve forward flow constraint check
         ErrCode = 0
         For JctIndex = 1 To GlobalDeclarations.MaxJctIndex
-            If GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.CheckValve Then
+            If GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.CHECK_VALVE Then
                 If GlobalDeclarations.JctObj(JctIndex).SpecialCondition = JunctionSpecStatusEnum.SpecialConditionNoSpecial Then
                     ConstraintSetEnabled = True
                     For i = 1 To 2
@@ -621,7 +621,7 @@ Partial Module Optimization_Mod
         ReDim UseControlValve((GlobalDeclarations.MaxJctIndex))
         ErrCode = 0
         For JctIndex = 1 To GlobalDeclarations.MaxJctIndex
-            If GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.ReliefValve Then
+            If GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE Then
                 ' Only FullOpen and BackPressureRelief relief valves without a special condition
                 ' are checked, and only against the pipe at PipeIndex(1).
                 If GlobalDeclarations.JctObj(JctIndex).JReliefValve.ValveType = ValveTypeEnum.FullOpen Or GlobalDeclarations.JctObj(JctIndex).JReliefValve.ValveType = ValveTypeEnum.BackPressureRelief Then

@@ -207,7 +207,7 @@ Partial Friend Class OutputControl_Form
                                 If .DisplayOrderCostReport(K).ParamID = I Then
                                     TempMsg = "Cost Report parameters can only be added once."
                                     TempObj = Me
-                                    ShowMessage(TempMsg, , vbExclamation, TempObj)
+                                    ShowMessage(TempMsg, MessageBoxButtons.OK, vbExclamation, TempObj)
                                     Exit Sub
                                 End If
                             Next K
@@ -285,7 +285,7 @@ Partial Friend Class OutputControl_Form
             If AddedCount = 0 Then
                 TempMsg = "No parameters were selected to Add."
                 TempObj = Me
-                ShowMessage(TempMsg, , vbExclamation, TempObj)
+                ShowMessage(TempMsg, MessageBoxButtons.OK, vbExclamation, TempObj)
             End If
 
             ' Reset selection for easier subsequent actions
@@ -299,7 +299,7 @@ Partial Friend Class OutputControl_Form
         Else ' No item selected
             TempMsg = "No parameters are selected for adding."
             TempObj = Me
-            ShowMessage(TempMsg, , vbExclamation, TempObj)
+            ShowMessage(TempMsg, MessageBoxButtons.OK, vbExclamation, TempObj)
         End If
 
     End Sub

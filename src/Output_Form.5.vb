@@ -38,7 +38,7 @@ Partial Friend Class Output_Form
         mvarGridTagForceSummary = "Force Summary"
         mvarGridTagJct = "Junction Output"
         mvarGridTagJctTransient = "Junction Transient"
-        mvarGridTagPipeComposition = "Junction Composition"
+        mvarGridTagJctComposition = "Junction Composition"
         mvarGridTagJctOptimization = "Junction Sizing"
         ' The keys are junction type indices and must match the constraints grids created for 0, 9
         ' and 17 below.

@@ -23,7 +23,7 @@ Partial Friend Class Output_Form
                         Else
                             textToCopy += ControlChars.CrLf
                         End If
-                        textToCopy += GetNodeText(node)
+                        textToCopy += GetNodeText(node, 0)
                     Next
                 Case 0
                     'Copy first selected node
@@ -36,7 +36,7 @@ Partial Friend Class Output_Form
                                 Dim test As String = RootNode.GetDisplayText(0)
                                 'Make sure to use the correct translation path
                                 If test = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, GetWarningLevelText(s.tag).ToUpper, "", "", "") Then
-                                    textToCopy += GetNodeText(RootNode)
+                                    textToCopy += GetNodeText(RootNode, 0)
                                     ' Only the first matching root node is copied.
                                     Exit For
                                 End If
@@ -45,7 +45,7 @@ Partial Friend Class Output_Form
                                 Dim test As String = RootNode.GetDisplayText(0)
                                 ' We 'are stuck with a funky include string context
                                 If test.Contains(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, GetWarningLevelText(s.tag).ToUpper)) Then
-                                    textToCopy += GetNodeText(RootNode)
+                                    textToCopy += GetNodeText(RootNode, 0)
                                     Exit For
                                 End If
                         End Select
@@ -75,7 +75,7 @@ Partial Friend Class Output_Form
                     Else
                         textToCopy += ControlChars.CrLf
                     End If
-                    textToCopy += GetNodeText(node)
+                    textToCopy += GetNodeText(node, 0)
                 Next
             End If
         Catch ex As Exception
@@ -103,7 +103,7 @@ Partial Friend Class Output_Form
                         Else
                             textToCopy += ControlChars.CrLf
                         End If
-                        textToCopy += GetNodeText(node)
+                        textToCopy += GetNodeText(node, 0)
                     Next
                 Case 0 ' Copy selected row items 
                     If tree.Selection.Count <> 0 Then textToCopy = tree.Selection.Item(0).GetDisplayText(0)
@@ -279,7 +279,7 @@ Partial Friend Class Output_Form
     End Sub
     Friend Sub ShowLabelDirections(ByRef State As Boolean)
         Dim ReturnString As String
-        If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: state = " & ToSTR(State))
+        If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: state = " & ToSTR(State), 0)
 
         With LBL_Directions
             ' The label is changed only when the requested state differs from its current
@@ -289,28 +289,28 @@ Partial Friend Class Output_Form
                     ReturnString = "To see output first complete the Checklist then choose Run Model from the Analysis Menu or toolbar."
                     ReturnString = ReturnString & ControlChars.CrLf & ControlChars.CrLf & "When multiple scenarios are displayed the current scenario must be run and have valid output."
                     ReturnString = ReturnString & ControlChars.CrLf & "Please run the current scenario or switch to one of the scenarios for which output is available."
-                    If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: setting multi-scenario caption")
+                    If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: setting multi-scenario caption", 0)
                     .Text = ReturnString
                     ' The longer multi-scenario text is placed a quarter of the way down the form.
                     .Top = Me.Height / 4
                     .Width = Me.Width * 0.8
                 Else
-                    If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: setting single-scenario caption")
+                    If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: setting single-scenario caption", 0)
                     .Text = "To see output first complete the Checklist then choose Run Model from the Analysis Menu or toolbar."
                     .Top = 8
                     .Width = Me.Width * 0.8
                 End If
 
-                If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: setting visible")
+                If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: setting visible", 0)
                 .Visible = True
             ElseIf (Not State) And .Visible Then 'remove it - if it is visible
-                If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: setting visible false")
+                If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In ShowLabelDirections: setting visible false", 0)
                 .Visible = False
                 ' A hidden label is also moved above the visible area.
                 .Top = -33
             End If
         End With
-        If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Leaving ShowLabelDirections")
+        If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Leaving ShowLabelDirections", 0)
     End Sub
     Friend Function ShowCurrentTimeInDetailedOutput(ByRef localTime As Single) As Boolean
         ' Scenario reports accept every time. Other data accept a time only if it falls inside

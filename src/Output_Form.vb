@@ -54,6 +54,7 @@ Partial Friend Class Output_Form
     ''' Double it came from, for example 0.1 is stored as 0.100000001490116.
     ''' </summary>
     Friend CurrentTime As Single
+    Dim bin As Boolean 'set once the form is disposed
     Dim SliderSetupActive As Boolean
     Dim SliderMouseMove As Boolean
     Dim NumNonJctSpecTabs As Integer
@@ -100,6 +101,128 @@ Partial Friend Class Output_Form
     Dim mvarGridTagJctMultiLoss As String
     Dim mvarGridTagSummary() As String
     Dim mvarGridTagPipeInternal As String
+
+    ''' <summary>
+    ''' The print settings of the output; the designer assigns a new PrintFormatProps.
+    ''' </summary>
+    Friend Property PrintFormat() As PrintFormatProps
+        Get
+            Return _PrintFormat
+        End Get
+        Set(ByVal Value As PrintFormatProps)
+            _PrintFormat = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Tags that name the output grids; they are set when the form loads.
+    ''' </summary>
+    Friend ReadOnly Property GridTagPipe() As String
+        Get
+            Return mvarGridTagPipe
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeInternal() As String
+        Get
+            Return mvarGridTagPipeInternal
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeTransient() As String
+        Get
+            Return mvarGridTagPipeTransient
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeComposition() As String
+        Get
+            Return mvarGridTagPipeComposition
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeHeatTransfer() As String
+        Get
+            Return mvarGridTagPipeHeatTransfer
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeOptimization() As String
+        Get
+            Return mvarGridTagPipeOptimization
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeConstraints() As String
+        Get
+            Return mvarGridTagPipeConstraints
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeDatabaseSource() As String
+        Get
+            Return mvarGridTagPipeDatabaseSource
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeMaxMinSummary() As String
+        Get
+            Return mvarGridTagPipeMaxMinSummary
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagForceSummary() As String
+        Get
+            Return mvarGridTagForceSummary
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeSlurry() As String
+        Get
+            Return mvarGridTagPipeSlurry
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagPipeSlurryTransient() As String
+        Get
+            Return mvarGridTagPipeSlurryTransient
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagJct() As String
+        Get
+            Return mvarGridTagJct
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagJctTransient() As String
+        Get
+            Return mvarGridTagJctTransient
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagJctComposition() As String
+        Get
+            Return mvarGridTagJctComposition
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagJctOptimization() As String
+        Get
+            Return mvarGridTagJctOptimization
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagJctDatabaseSource() As String
+        Get
+            Return mvarGridTagJctDatabaseSource
+        End Get
+    End Property
+    ''' <summary>
+    ''' Keyed by junction type; only the types given a constraints grid (0, 9 and 17) have a tag.
+    ''' </summary>
+    Friend ReadOnly Property GridTagJctConstraints(ByVal Index As Integer) As String
+        Get
+            Return mvarGridTagJctConstraints(Index)
+        End Get
+    End Property
+    ''' <summary>
+    ''' The output tag of junction type Index (1 to 29); the form's default property, so Me(i) reads it.
+    ''' </summary>
+    Default Friend ReadOnly Property GridTagJctAll(ByVal Index As Integer) As String
+        Get
+            Return mvarGridTagJctAll(Index)
+        End Get
+    End Property
+    Friend ReadOnly Property GridTagSummary(ByVal Index As Integer) As String
+        Get
+            Return mvarGridTagSummary(Index)
+        End Get
+    End Property
 
     ''' <summary>
     ''' These lists are Nothing until they are constructed. Code that loops over them before the

@@ -523,7 +523,7 @@ Partial Module Output_Mod
 			.NumPipeInternalParamsUsed = 1
 			' Segment length is always column 1 and is forced on, whatever the pipe display order
 			' holds.
-			.DisplayOrderPipeInternal(.NumPipeInternalParamsUsed).ParamID = ComponentData.PipeInternalParamID.SegmentLength
+			.DisplayOrderPipeInternal(.NumPipeInternalParamsUsed).ParamID = PipeInternalParamID.SegmentLength
 			' Its units follow the pipe SegLength column when that column is shown. Otherwise the
 			' preferred length units are used.
 			If IsPipeOutputParameterUsed(PipeOutputParamID.SegLength) Then

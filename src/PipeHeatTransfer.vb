@@ -87,7 +87,7 @@ Friend Class PipeHeatTransfer
         Dim D As Double
         Dim Temp_Renamed As Integer
 
-        chIN = sepTypeEnum.CommaSeparator
+        chIN = sepTypeEnum.SepTypeComma
         ModelFileRead_Mod.GetIntegerData(ArchiveString, IPos, chIN, NumSectionsinData, Temp_Renamed)
         ' A zero count or a nonzero Temp_Renamed stops here and leaves the current profile
         ' untouched.

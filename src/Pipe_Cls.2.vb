@@ -420,7 +420,7 @@ ErrHandler:
                 ' The existing tab-separated entries are scanned so that a description already
                 ' present is not added a second time.
                 While Exists = False And j < TempLen
-                    GetStringData(mvarCostTypeDBDesc(Index), j, sepTypeEnum.sepTab, TempStr, TempID, True)
+                    GetStringData(mvarCostTypeDBDesc(Index), j, sepTypeEnum.sepTypeTab, TempStr, TempID, True)
                     If TempStr = value Then Exists = True
                 End While
 
@@ -482,7 +482,7 @@ ErrHandler:
                 Exists = False
                 ' The existing entries are scanned so that a repeated description is skipped.
                 While Exists = False And j < TempLen
-                    GetStringData(mvarAddLossCostTypeDBDesc(Index), j, sepTypeEnum.sepTab, TempStr, TempID, True)
+                    GetStringData(mvarAddLossCostTypeDBDesc(Index), j, sepTypeEnum.sepTypeTab, TempStr, TempID, True)
                     If TempStr = value Then Exists = True
                 End While
 

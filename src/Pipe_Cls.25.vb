@@ -768,7 +768,7 @@ Partial Friend Class Pipe_Cls
                 For index As Integer = 1 To mvarNumCostMults
                     If mvarCostMultValue(index) <> AdjustValue Or TypeFlag >= PopUpConstants.popupAllData Then
                         LineCount = LineCount + 1
-                        If mvarCostMultType(index) = optobjCostTypeEnum.optobjCostTypeLosses Then
+                        If mvarCostMultType(index) = optobjCostTypeEnum.optobjCostTypeOperation Then
                             LineData(LineCount) = "Fittings/Losses Cost Multiplier= " _
                                     & ToSTR(mvarCostMultValue(index)) & AdjustString
                             ListItemData(LineCount) = PopUpListConstants.popupCostMultipliersLosses

@@ -55,7 +55,7 @@ Partial Friend Class Pipe_Cls
 
         ' Positions are 1-based, so reading starts at the first character.
         CalcArchivePosition = 1
-        SeparatorPosition = GlobalDeclarations.sepTypeEnum.TabSep
+        SeparatorPosition = GlobalDeclarations.sepTypeEnum.sepTypeTab
         ' The first three fields are read for every sizing method. This first GeoData value is
         ' overwritten before it is used.
         Call GetIntegerData(ArchiveString, CalcArchivePosition, SeparatorPosition, GeoData, ReadOK)
@@ -252,7 +252,7 @@ Partial Friend Class Pipe_Cls
         Dim NumContour As Integer
 
         CalcArchivePosition = 1
-        SeparatorPosition = GlobalDeclarations.sepTypeEnum.TabSep
+        SeparatorPosition = GlobalDeclarations.sepTypeEnum.sepTypeTab
         ' Cleared first, so only an unknown InputType reports -1.
         ReturnErrFlag = 0
         'Read past these values

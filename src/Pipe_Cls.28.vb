@@ -53,7 +53,7 @@ Partial Friend Class Pipe_Cls
         ' The archive is one comma-separated sequence read from its first character. Each Get call
         ' carries on from where the previous one stopped, so the reads must stay in archive order.
         ArchivePointer = 1
-        sepType = sepTypeEnum.Comma
+        sepType = sepTypeEnum.SepTypeComma
         ' The flag is cleared first so that only an unknown column can leave it nonzero.
         ReturnErrFlag = 0
 

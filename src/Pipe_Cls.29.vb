@@ -18,38 +18,38 @@ Partial Class Pipe_Cls
         ' Fields are read in a fixed order through the shared ptr, so this order must match the
         ' order the output was archived in. This first integer is read only to advance ptr and is
         ' overwritten below.
-        Call GetIntegerData(ArchiveString, ptr, sepTypeEnum.Comma, numarcobj, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, OutputFlowPipe, junkint)
+        Call GetIntegerData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, numarcobj, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, OutputFlowPipe, junkint)
 
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipePressureInlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipePressureOutlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeTempInlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeTempOutlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeEnthInlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeEnthOutlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeAInlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeAOutlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeGammaInlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeGammaOutlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeMachInlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeMachOutlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeRgInlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeRgOutlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeZInlet, junkint)
-        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, mvarPipeZOutlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipePressureInlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipePressureOutlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeTempInlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeTempOutlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeEnthInlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeEnthOutlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeAInlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeAOutlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeGammaInlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeGammaOutlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeMachInlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeMachOutlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeRgInlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeRgOutlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeZInlet, junkint)
+        Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, mvarPipeZOutlet, junkint)
         ' The second integer is the concentration count. The array is sized from it before the
         ' loop fills entries 1 through that count.
-        Call GetIntegerData(ArchiveString, ptr, sepTypeEnum.Comma, numarcobj, junkint)
+        Call GetIntegerData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, numarcobj, junkint)
         Call InitializeConcentrations(numarcobj)
 
         For ind = 1 To numarcobj
-            Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.Comma, value, junkint)
+            Call GetDoubleData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, value, junkint)
             mvarOutputConc(ind) = value
         Next ind
 
-        Call GetIntegerData(ArchiveString, ptr, sepTypeEnum.Comma, ModelStatus, junkint)
+        Call GetIntegerData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, ModelStatus, junkint)
         ' numarcobj is reused as scratch here to carry the choke status.
-        Call GetIntegerData(ArchiveString, ptr, sepTypeEnum.Comma, numarcobj, junkint)
+        Call GetIntegerData(ArchiveString, ptr, sepTypeEnum.SepTypeComma, numarcobj, junkint)
         ChokeStatus = numarcobj
 
         ' The wall heat-transfer object continues reading from the same ptr, so its fields must

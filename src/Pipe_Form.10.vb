@@ -77,7 +77,7 @@ Partial Friend Class Pipe_Form
 
         End If
 
-        If HeatTransferModel = HT.FluxTempProfile Then
+        If HeatTransferModel = HT.Convection_HeatTrace Then
             If FormPipeObj.TraceType = TraceTypeEnum.PowerAndNumberTurns Then
                 OPT_TracingPowerTurns.Checked = True
             Else
@@ -130,7 +130,7 @@ Partial Friend Class Pipe_Form
                 OPT_Air.Checked = False
                 OPT_Water.Checked = False
 
-            Case HT.FixedTemp
+            Case HT.Isothermal
 
                 TXT_TAmb.Text = ""
                 TXT_HeatFlux.Text = ""
@@ -179,7 +179,7 @@ Partial Friend Class Pipe_Form
                     TXT_HeatFlux.Focus()
                 End If
 
-            Case HT.FixedHeatFlux
+            Case HT.HeatFlux
 
                 TXT_TAmb.Text = ""
                 TXT_HeatFlux.Text = ""
@@ -222,7 +222,7 @@ Partial Friend Class Pipe_Form
                     TXT_HeatFlux.Focus()
                 End If
 
-            Case HT.SpecifiedHeatRate
+            Case HT.FixedHeatRate
 
                 TXT_TAmb.Text = ""
                 TXT_HeatFlux.Text = ""
@@ -265,7 +265,7 @@ Partial Friend Class Pipe_Form
                     TXT_HeatFlux.Focus()
                 End If
 
-            Case HT.FixedConvection, HT.BoundaryLayer, HT.FluxTempProfile
+            Case HT.Convection, HT.Convection_HeatFlux, HT.Convection_HeatTrace
 
                 LBL_Resistance.Enabled = True
                 CMB_ResistanceGeometry.Enabled = True
@@ -283,7 +283,7 @@ Partial Friend Class Pipe_Form
                 ' Ambient temperature and fluid velocity text are cleared only when arriving from
                 ' a model outside this group. Switching among the three convection-style models
                 ' keeps what was typed.
-                If LastHTModelType <> HT.FixedConvection And LastHTModelType <> HT.BoundaryLayer And LastHTModelType <> HT.FluxTempProfile Then
+                If LastHTModelType <> HT.Convection And LastHTModelType <> HT.Convection_HeatFlux And LastHTModelType <> HT.Convection_HeatTrace Then
                     TXT_TAmb.Text = ""
                     TXT_FluidVelocity_PipeDepth.Text = ""
                 End If
@@ -308,14 +308,14 @@ Partial Friend Class Pipe_Form
                 FRM_Insulation.Visible = False
                 FRM_AmbientConditions.Visible = True
 
-                If HeatTransferModel = HT.FixedConvection Then
+                If HeatTransferModel = HT.Convection Then
                     LBL_HeatFlux.Visible = False
                     TXT_HeatFlux.Visible = False
                     CMB_HeatFluxUnits.Visible = False
                     TXT_HeatFlux.Enabled = False
                     CMB_HeatFluxUnits.Enabled = False
 
-                ElseIf HeatTransferModel = HT.BoundaryLayer Then
+                ElseIf HeatTransferModel = HT.Convection_HeatFlux Then
                     CMB_HeatFluxUnits.Top = 91
                     TXT_HeatFlux.Top = CMB_HeatFluxUnits.Top + 1
                     LBL_HeatFlux.Top = CMB_HeatFluxUnits.Top + 5
@@ -327,7 +327,7 @@ Partial Friend Class Pipe_Form
                     CMB_HeatFluxUnits.Enabled = True
                     Units_Mod.Load_HeatFlux_Units(CMB_HeatFluxUnits)
 
-                ElseIf HeatTransferModel = HT.FluxTempProfile Then
+                ElseIf HeatTransferModel = HT.Convection_HeatTrace Then
                     LBL_HeatFlux.Visible = False
                     TXT_HeatFlux.Visible = False
                     TXT_HeatFlux.Enabled = False
@@ -342,9 +342,9 @@ Partial Friend Class Pipe_Form
                 ' any other model, rebuilds it. The test reads the model combo's selected value,
                 ' not the HeatTransferModel argument, so the two must agree for the skip to behave
                 ' as intended.
-                If (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.FixedConvection And (LastHTModelType = HT.BoundaryLayer Or LastHTModelType = HT.FluxTempProfile)) _
-                 Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.BoundaryLayer And (LastHTModelType = HT.FixedConvection Or LastHTModelType = HT.FluxTempProfile)) _
-                 Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.FluxTempProfile And (LastHTModelType = HT.BoundaryLayer Or LastHTModelType = HT.FixedConvection)) Then
+                If (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.Convection And (LastHTModelType = HT.Convection_HeatFlux Or LastHTModelType = HT.Convection_HeatTrace)) _
+                 Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.Convection_HeatFlux And (LastHTModelType = HT.Convection Or LastHTModelType = HT.Convection_HeatTrace)) _
+                 Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue() = HT.Convection_HeatTrace And (LastHTModelType = HT.Convection_HeatFlux Or LastHTModelType = HT.Convection)) Then
 
                 Else
                     SetupHeatTransferGrid()
@@ -357,7 +357,7 @@ Partial Friend Class Pipe_Form
                 ' Fluid velocity and the air/water choice are enabled only when that entry has
                 ' ConductivitySourceType 1 and ConvectionCoeff 0. When enabled, Air becomes the
                 ' default if neither option is checked, so one option is always selected.
-                Dim pipeHTObj As HeatTransferResistance = FormPipeObj.HTResistance(HT.FluxTempProfile)
+                Dim pipeHTObj As HeatTransferResistance = FormPipeObj.HTResistance(HT.Convection_HeatTrace)
 
                 If (pipeHTObj.ConductivitySourceType = 1 And pipeHTObj.ConvectionCoeff = 0) Then
 

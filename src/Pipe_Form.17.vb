@@ -137,14 +137,14 @@ Partial Friend Class Pipe_Form
 						GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(.HTResistance(i).ConductivitySourceType))
 						'set value:
 						Select Case KSourceIndex(GRD_HeatTransfer.get_TextMatrix(i + 1, j))
-							Case KSourceEnum.ksFixed
+							Case KSourceEnum.kSourceUserSpecified
 								If (.HTResistance(i).Conductivity > 0) Then
 									GRD_HeatTransfer.set_TextMatrix(i + 1, 3, CommonStrings.ToSTR(.HTResistance(i).Conductivity)) 'K
 								Else
 									GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 								End If
 								CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
-							Case KSourceEnum.ksInsulation
+							Case KSourceEnum.kSourceMSTDatabase
 								If Not CommonStrings.EmptyString(.HTResistance(i).ConductivitySourceName) Then
 									'get the pipe components' insulation:
 									If i < 3 Then
@@ -161,14 +161,14 @@ Partial Friend Class Pipe_Form
 											If ComponentData.PipeMaterialList(PipeMaterialIndex).PipeSize(PipeSizeIndex).PipeType(PipeTypeIndex).NumInsulationDataSets(-1, -1) > 0 Then
 												GRD_HeatTransfer.set_TextMatrix(i + 1, 3, ComponentData.PipeMaterialList(PipeMaterialIndex).PipeSize(PipeSizeIndex).PipeType(PipeTypeIndex).InsulationDataSetDefault) 'K source
 											Else
-												GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.ksFixed))
+												GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
 												GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 											End If
 										End If
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									Else
 										'no selection yet
-										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.ksFixed))
+										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									End If
@@ -176,7 +176,7 @@ Partial Friend Class Pipe_Form
 									GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString) 'K source
 									CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 								End If
-							Case KSourceEnum.ksCustomInsulation
+							Case KSourceEnum.kSourceInsulationDatabase
 								If Not CommonStrings.EmptyString(.HTResistance(i).ConductivitySourceName) Then
 									' A custom insulation that is not found in the custom database
 									' resets the row to Fixed with an empty K, so no stale name is
@@ -185,7 +185,7 @@ Partial Friend Class Pipe_Form
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, .HTResistance(i).ConductivitySourceName) 'K source
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									Else
-										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.ksFixed))
+										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									End If
@@ -203,7 +203,7 @@ Partial Friend Class Pipe_Form
 					' value goes to the U column, not to K.
 					GRD_HeatTransfer.set_TextMatrix(i + 1, j, IntConvSourceText(.HTResistance(i).ConductivitySourceType))
 					Select Case IntConvSourceIndex(GRD_HeatTransfer.get_TextMatrix(i + 1, j))
-						Case KSourceEnum.ksFixed
+						Case KSourceEnum.kSourceUserSpecified
 							If (.HTResistance(i).ConvectionCoeff > 0) Then
 								GRD_HeatTransfer.set_TextMatrix(i + 1, 6, CommonStrings.ToSTR(.HTResistance(i).ConvectionCoeff)) 'U
 							Else
@@ -223,7 +223,7 @@ Partial Friend Class Pipe_Form
 					i = 6
 					GRD_HeatTransfer.set_TextMatrix(i + 1, j, IntConvSourceText(.HTResistance(i).ConductivitySourceType))
 					Select Case IntConvSourceIndex(GRD_HeatTransfer.get_TextMatrix(i + 1, j))
-						Case KSourceEnum.ksFixed
+						Case KSourceEnum.kSourceUserSpecified
 							If (.HTResistance(i).ConvectionCoeff > 0) Then
 								GRD_HeatTransfer.set_TextMatrix(i + 1, 6, CommonStrings.ToSTR(.HTResistance(i).ConvectionCoeff)) 'U
 							Else
@@ -299,14 +299,14 @@ Partial Friend Class Pipe_Form
 						GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(.HTResistance(i).ConductivitySourceType))
 						'set value:
 						Select Case KSourceIndex(GRD_HeatTransfer.get_TextMatrix(i + 1, j))
-							Case KSourceEnum.ksFixed
+							Case KSourceEnum.kSourceUserSpecified
 								If (.HTResistance(i).Conductivity > 0) Then
 									GRD_HeatTransfer.set_TextMatrix(i + 1, 3, CommonStrings.ToSTR(.HTResistance(i).Conductivity)) 'K
 								Else
 									GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 								End If
 								CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
-							Case KSourceEnum.ksInsulation
+							Case KSourceEnum.kSourceMSTDatabase
 								If Not CommonStrings.EmptyString(.HTResistance(i).ConductivitySourceName) Then
 									'get the pipe components' insulation:
 									If i < 3 Then
@@ -319,14 +319,14 @@ Partial Friend Class Pipe_Form
 											If ComponentData.PipeMaterialList(PipeMaterialIndex).PipeSize(PipeSizeIndex).PipeType(PipeTypeIndex).NumInsulationDataSets(-1, -1) > 0 Then
 												GRD_HeatTransfer.set_TextMatrix(i + 1, 3, ComponentData.PipeMaterialList(PipeMaterialIndex).PipeSize(PipeSizeIndex).PipeType(PipeTypeIndex).InsulationDataSetDefault) 'K source
 											Else
-												GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.ksFixed))
+												GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
 												GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 											End If
 										End If
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									Else
 										'no selection yet
-										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.ksFixed))
+										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									End If
@@ -334,13 +334,13 @@ Partial Friend Class Pipe_Form
 									GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString) 'K source
 									CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 								End If
-							Case KSourceEnum.ksCustomInsulation
+							Case KSourceEnum.kSourceInsulationDatabase
 								If Not CommonStrings.EmptyString(.HTResistance(i).ConductivitySourceName) Then
 									If (DBCustom_Mod.GetCustomInsulationIndex(.HTResistance(i).ConductivitySourceName) > 0) Then
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, .HTResistance(i).ConductivitySourceName) 'K source
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									Else
-										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.ksFixed))
+										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									End If
@@ -356,7 +356,7 @@ Partial Friend Class Pipe_Form
 					i = 1
 					GRD_HeatTransfer.set_TextMatrix(i + 1, j, IntConvSourceText(.HTResistance(i).ConductivitySourceType))
 					Select Case IntConvSourceIndex(GRD_HeatTransfer.get_TextMatrix(i + 1, j))
-						Case KSourceEnum.ksFixed
+						Case KSourceEnum.kSourceUserSpecified
 							If (.HTResistance(i).ConvectionCoeff > 0) Then
 								GRD_HeatTransfer.set_TextMatrix(i + 1, 6, CommonStrings.ToSTR(.HTResistance(i).ConvectionCoeff)) 'U
 							Else
@@ -375,7 +375,7 @@ Partial Friend Class Pipe_Form
 						' For buried pipe, row 7 shows a fixed conductivity in the K column
 						' instead of a U coefficient. Any other source leaves the row's value
 						' cells untouched.
-						Case KSourceEnum.ksFixed
+						Case KSourceEnum.kSourceUserSpecified
 							If (.HTResistance(i).Conductivity > 0) Then
 								GRD_HeatTransfer.set_TextMatrix(i + 1, 3, CommonStrings.ToSTR(.HTResistance(i).Conductivity))
 							Else

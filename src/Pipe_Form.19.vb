@@ -520,7 +520,7 @@ Partial Friend Class Pipe_Form
         FillingFluid = My.Resources.PipeLiquidFluid
 
         Dim x As Integer
-        Dim FillingGraphics As Graphics = Graphics.FromImage(FillingPipe)
+        Dim FillingGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(FillingPipe)
         UpdateFillingJunctionPicture(FillingGraphics)
         ' The 204 and 597 edges bound where fluid tiles may be drawn inside the pipe image.
         ComputeInterfaceImageLocation(interfacePoint, firstCapInnerEdge, secondCapInnerEdge)

@@ -425,7 +425,7 @@ Module Printer_Mod
                     ' so the dialog cannot cover the captured area. The bitmap bm is used only by
                     ' the third option.
                     Dim bm As New Bitmap(rect.Width, rect.Height, Drawing.Imaging.PixelFormat.Format32bppRgb)
-                    Dim g As Graphics = Graphics.FromImage(bm)
+                    Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bm)
                     g.CopyFromScreen(CInt(loc.X), CInt(loc.Y), 0, 0, rect.Size, CopyPixelOperation.SourceCopy)
 
 

@@ -25,23 +25,23 @@ Partial Friend Class Pump
         Select Case ParamNum
             Case PumpParams.ppPumpType
                 Select Case PumpType
-                    Case PumpTypeEnum.pumptypeVariableSpeed
-                        If PumpCategory = PumpCategoryEnum.pcProducerGasCMP Then
+                    Case PumpTypeEnum.PumpTypeCurve
+                        If PumpCategory = PumpCategoryEnum.CompressorMap Then
                             ClipSB.Append(vbTab & "Compressor Map")
                         Else
                             ClipSB.Append(vbTab & "Comp./Fan Curve")
                         End If
-                    Case PumpTypeEnum.pumptypeFixedSpeed
+                    Case PumpTypeEnum.PumpTypeVolFlow
                         ClipSB.Append(vbTab & "Vol. Flow")
-                    Case PumpTypeEnum.pumptypeFixedMassFlow
+                    Case PumpTypeEnum.PumpTypeMassFlow
                         ClipSB.Append(vbTab & "Mass Flow")
-                    Case PumpTypeEnum.pumptypeFixedHead
+                    Case PumpTypeEnum.PumpTypeFixedHeadRise
                         ClipSB.Append(vbTab & "Fixed Head Rise")
-                    Case PumpTypeEnum.pumptypeFixedPressure
+                    Case PumpTypeEnum.PumpTypeFixedPressureRise
                         ClipSB.Append(vbTab & "Fixed Pressure Rise")
-                    Case PumpTypeEnum.pumptypeFixedCompRatio
+                    Case PumpTypeEnum.PumpTypeFixedCompressionRatio
                         ClipSB.Append(vbTab & "Fixed Compresion Ratio")
-                    Case PumpTypeEnum.pumptypeReciprocating
+                    Case PumpTypeEnum.PumpTypeReciprocatingCompressor
                         If GetAppNumber("") = 9 Then
                             ClipSB.Append(vbTab & "Reciprocating Pump")
                         ElseIf GetAppNumber("") = 20 Then
@@ -52,7 +52,7 @@ Partial Friend Class Pump
                 ' The configuration name is shown only for a variable speed pump with a selected
                 ' configuration (CurrentConfig > 0). Compressor maps and other pump types show
                 ' "N/A"; a variable speed pump with no configuration shows "Undefined".
-                ClipSB.Append(vbTab & If(PumpType = pumptypeVariableSpeed And CurrentConfig > 0, If(PumpCategory = PumpCategoryEnum.pcProducerGasCMP, "N/A", mvarPumpConfig(CurrentConfig).ConfigName), If(PumpType = pumptypeVariableSpeed, "Undefined", "N/A")))
+                ClipSB.Append(vbTab & If(PumpType = pumptypeVariableSpeed And CurrentConfig > 0, If(PumpCategory = PumpCategoryEnum.CompressorMap, "N/A", mvarPumpConfig(CurrentConfig).ConfigName), If(PumpType = pumptypeVariableSpeed, "Undefined", "N/A")))
             Case PumpParams.ppfluidtype
                 Exit Sub
             Case PumpParams.ppDesignFlowHead
@@ -66,7 +66,7 @@ Partial Friend Class Pump
                     If SlurryMode() = slurrymodeEnum.slurrymodeSettling Then
                         ClipSB.Append(vbTab & Junction_Mod.SlurryFlowText(SlurryFlowType))
                     End If
-                ElseIf PumpType = PumpTypeEnum.pumptypeFixedCompRatio Then
+                ElseIf PumpType = PumpTypeEnum.PumpTypeFixedCompressionRatio Then
                     ' A compression ratio has no unit, but the unit cell is still written empty to
                     ' keep two cells.
                     ClipSB.Append(vbTab & ToSTR(DesignFlowHead))
@@ -181,18 +181,18 @@ Partial Friend Class Pump
             Case PumpParams.ppFlowRate
                 ' Variable speed pumps give four cells: flow label, flow unit, pressure label and
                 ' pressure unit. Every other pump type gets four blanks.
-                If PumpType = PumpTypeEnum.pumptypeVariableSpeed Then
+                If PumpType = PumpTypeEnum.PumpTypeCurve Then
                     Select Case FlowType
-                        Case FlowTypeEnum.VolumeFlow
+                        Case FlowTypeEnum.TYPE_VOLFLOW
                             ClipSB.Append(vbTab & "Vol. Flow Rate")
                             ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufFlow, FlowUnits.Trim()))
-                        Case FlowTypeEnum.MassFlow
+                        Case FlowTypeEnum.TYPE_MASSFLOW
                             ClipSB.Append(vbTab & "Mass Flow Rate")
                             ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufMassFlow, FlowUnits.Trim()))
-                        Case FlowTypeEnum.FlowType_CorrectedMassFlow
+                        Case FlowTypeEnum.TYPE_MASSFLOW_CORRECTED
                             ClipSB.Append(vbTab & "Corrected Mass Flow")
                             ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufMassFlow, FlowUnits.Trim()))
-                        Case FlowTypeEnum.FlowType_NonDimensionalMassFlow
+                        Case FlowTypeEnum.TYPE_MASSFLOW_NONDIMENSIONAL
                             ClipSB.Append(vbTab & "Non-dimensional Mass Flow")
                             ' Composite unit text built as "<mass flow unit> * <temperature
                             ' unit>^0.5 / <pressure unit>", using the reference inlet units.
@@ -201,18 +201,18 @@ Partial Friend Class Pump
 
                     ' A compressor map is always shown as a stagnation pressure ratio, whatever
                     ' PressureType holds.
-                    If PumpCategory = PumpCategoryEnum.pcProducerGasCMP Then
+                    If PumpCategory = PumpCategoryEnum.CompressorMap Then
                         ClipSB.Append(vbTab & "Stagnation Pressure Ratio")
                         ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPercent, PressureUnits.Trim()))
                     Else
                         Select Case PressureType
-                            Case PressureTypeEnum.HeadRise
+                            Case PressureTypeEnum.TYPE_HGL
                                 ClipSB.Append(vbTab & "Head Rise")
                                 ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufAxialLength, PressureUnits.Trim()))
-                            Case PressureTypeEnum.PressureRise
+                            Case PressureTypeEnum.TYPE_PRESSURE
                                 ClipSB.Append(vbTab & "Pressure Rise")
                                 ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufDp, PressureUnits.Trim()))
-                            Case PressureTypeEnum.CompressionRatio
+                            Case PressureTypeEnum.TYPE_COMPRESSION_RATIO
                                 ClipSB.Append(vbTab & "Compression Ratio")
                                 ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPercent, PressureUnits.Trim()))
                         End Select
@@ -223,7 +223,7 @@ Partial Friend Class Pump
             Case PumpParams.ppEqnCurveFit
                 ' Compressor maps are excluded here and in the efficiency case, but not in the
                 ' NPSH case below.
-                If PumpType = PumpTypeEnum.pumptypeVariableSpeed And CurrentConfig > 0 AndAlso PumpCategory <> PumpCategoryEnum.pcProducerGasCMP Then
+                If PumpType = PumpTypeEnum.PumpTypeCurve And CurrentConfig > 0 AndAlso PumpCategory <> PumpCategoryEnum.CompressorMap Then
                     With mvarPumpConfig(CurrentConfig)
                         If .CurveFitType = CurveFitTypeEnum.cfEquation Then
                             ' Always five cells. Constants up to index NumCurveFitConsts are
@@ -251,7 +251,7 @@ Partial Friend Class Pump
                     ClipSB.Append(vbTab & vbTab & vbTab & vbTab & vbTab)
                 End If
             Case PumpParams.ppNPSHEqnCurveFit
-                If PumpType = PumpTypeEnum.pumptypeVariableSpeed And CurrentConfig > 0 Then
+                If PumpType = PumpTypeEnum.PumpTypeCurve And CurrentConfig > 0 Then
                     With mvarPumpConfig(CurrentConfig)
                         If .NPSHCurveFitType = CurveFitTypeEnum.cfEquation Then
                             ' Same five-cell padding as the head curve: constants up to
@@ -273,7 +273,7 @@ Partial Friend Class Pump
                     ClipSB.Append(vbTab & vbTab & vbTab & vbTab & vbTab)
                 End If
             Case PumpParams.ppEffEqnCurveFit
-                If PumpType = PumpTypeEnum.pumptypeVariableSpeed And CurrentConfig > 0 AndAlso PumpCategory <> PumpCategoryEnum.pcProducerGasCMP Then
+                If PumpType = PumpTypeEnum.PumpTypeCurve And CurrentConfig > 0 AndAlso PumpCategory <> PumpCategoryEnum.CompressorMap Then
                     With mvarPumpConfig(CurrentConfig)
                         If .EffCurveFitType = 1 Then
                             ' Same five-cell padding, driven by NumEffCurveFitConsts.
@@ -294,13 +294,13 @@ Partial Friend Class Pump
                     ClipSB.Append(vbTab & vbTab & vbTab & vbTab & vbTab)
                 End If
             Case PumpParams.ppNPSHAffinityExponent
-                If PumpType = PumpTypeEnum.pumptypeVariableSpeed And CurrentConfig > 0 Then
+                If PumpType = PumpTypeEnum.PumpTypeCurve And CurrentConfig > 0 Then
                     ClipSB.Append(vbTab & ToSTR(mvarPumpConfig(CurrentConfig).NPSHAffinityExponent))
                 Else
                     ClipSB.Append(vbTab)
                 End If
             Case PumpParams.ppRunoutFlow
-                If PumpType = PumpTypeEnum.pumptypeVariableSpeed And CurrentConfig > 0 Then
+                If PumpType = PumpTypeEnum.PumpTypeCurve And CurrentConfig > 0 Then
                     If UnitsExist(mvarPumpConfig(CurrentConfig).RunoutFlowUnits) Then
                         ClipSB.Append(vbTab & ToSTR(mvarPumpConfig(CurrentConfig).RunoutFlow))
                         ' The unit family follows FlowType, so the runout flow is read in the same
@@ -364,8 +364,8 @@ Partial Friend Class Pump
                         ClipSB.Append(vbTab & ToSTR(NumberSeriesPumps) & " Series")
                 End Select
             Case PumpParams.ppImpellerRatio
-                If PumpType = PumpTypeEnum.pumptypeVariableSpeed Then
-                    If PumpCategory = PumpCategoryEnum.pcProducerGasCMP Then
+                If PumpType = PumpTypeEnum.PumpTypeCurve Then
+                    If PumpCategory = PumpCategoryEnum.CompressorMap Then
                         ClipSB.Append(vbTab & "N/A")
                     ElseIf ImpellerVariationType <= 1 Then
                         ' ImpellerRatio is a fraction shown as a percent, for example 0.9 becomes
@@ -464,7 +464,7 @@ Partial Friend Class Pump
             Case PumpParams.ppStagnationStatic
                 ' A compressor map is always reported as stagnation, whatever the Stagnation
                 ' setting is.
-                If PumpCategory = PumpCategoryEnum.pcProducerGasCMP Then
+                If PumpCategory = PumpCategoryEnum.CompressorMap Then
                     ClipSB.Append(vbTab & "Stagnation")
                 ElseIf Stagnation = pumppressuremodeStagnation Then
                     ClipSB.Append(vbTab & "Stagnation")
@@ -474,7 +474,7 @@ Partial Friend Class Pump
             Case PumpParams.ppControlValue
                 ' Three cells (value, unit, pressure basis), plus the slurry flow cell in settling
                 ' mode. The else branch writes the same number of blanks.
-                If PumpType = PumpTypeEnum.pumptypeVariableSpeed And UnitsExist(ControlUnits) And ControlType <> PumpCtrlTypeEnum.ctrlNone Then
+                If PumpType = PumpTypeEnum.PumpTypeCurve And UnitsExist(ControlUnits) And ControlType <> PumpCtrlTypeEnum.ctrlNone Then
                     ClipSB.Append(vbTab & ToSTR(ControlValue))
                     ClipSB.Append(vbTab & GetCustomDisplayUnit(GetControlTypeUnitFamily(ControlType), ControlUnits))
                     If IsControlDischargePressurePump Then
@@ -611,7 +611,7 @@ Partial Friend Class Pump
                     Else
                         ClipSB.Append(vbTab)
                     End If
-                ElseIf PumpCategory = PumpCategoryEnum.pcProducerGasCMP Then
+                ElseIf PumpCategory = PumpCategoryEnum.CompressorMap Then
                     If RatedPumpSpeedRPM > 0.0# Then
                         ClipSB.Append(vbTab & ToSTR(RatedPumpSpeedRPM))
                     Else
@@ -792,11 +792,11 @@ Partial Friend Class Pump
                 End If
             Case PumpParams.ppPumpCategory
                 Select Case PumpCategory
-                    Case PumpCategoryEnum.pcProducerGas, PumpCategoryEnum.pcProducerGasCMP
+                    Case PumpCategoryEnum.pcProducerGas, PumpCategoryEnum.CompressorMap
                         ClipSB.Append(vbTab & "Centrifugal")
-                    Case PumpCategoryEnum.pcPositiveDisplacement
+                    Case PumpCategoryEnum.PositiveDisplacement
                         ClipSB.Append(vbTab & "Positive Displacement")
-                    Case PumpCategoryEnum.PumpCategory_CentrifugalInterstageBleed
+                    Case PumpCategoryEnum.MultistageWithTakeoff
                         ClipSB.Append(vbTab & "Centrifugal, Interstage Bleed")
                 End Select
             Case PumpParams.ppJunctionNosForLineSizeCalcsUpstream
@@ -813,7 +813,7 @@ Partial Friend Class Pump
                     ClipSB.Append(vbTab & "J" & ToSTR(DownstreamJctForTakeoffCalcs))
                 End If
             Case PumpParams.ppPDAccHeadFlag
-                If PumpCategory = PumpCategoryEnum.pcPositiveDisplacement Then
+                If PumpCategory = PumpCategoryEnum.PositiveDisplacement Then
                     ' Five cells either way: type text, C, fluid text, K and speed. Otherwise five
                     ' "N/A" cells.
                     If CalcPDAccHead Then
@@ -858,7 +858,7 @@ Partial Friend Class Pump
                 ' Every branch of this case yields ten cells. Steady is the label plus nine
                 ' blanks. Periodic is label, head count, speed and "rpm", then either bore, stroke
                 ' and rod length each with a unit, or six blanks. Any other pump gets ten blanks.
-                If PumpCategory = PumpCategoryEnum.pcPositiveDisplacement And PumpType <> PumpTypeEnum.pumptypeReciprocating Then
+                If PumpCategory = PumpCategoryEnum.PositiveDisplacement And PumpType <> PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                     If PD_FlowrateType = PDFlowrateCalcSteady Then
                         ClipSB.Append(vbTab & "Steady")
                     ElseIf PD_FlowrateType = PDFlowrateCalcPeriodicSimple Then
@@ -885,7 +885,7 @@ Partial Friend Class Pump
             Case PumpParams.ppRefInletConditionsType
                 ' Four cells: pressure, pressure unit, temperature and temperature unit. The ISO
                 ' option writes fixed values converted only in their unit label.
-                If PressureType = PressureTypeEnum.CompressionRatio Then
+                If PressureType = PressureTypeEnum.TYPE_COMPRESSION_RATIO Then
                     Select Case RefInletConditionsType
                         Case refInletConditionsEnum.ISO
                             'Values from ISO 2314, Paragraph 3.3, Page 10 
@@ -895,7 +895,7 @@ Partial Friend Class Pump
                             ClipSB.Append(vbTab & RefInletPressure.ToString() & vbTab & GetCustomDisplayUnit(UnitsFamily.ufPressure, RefInletPressureUnits))
                             ClipSB.Append(vbTab & RefInletTemperature.ToString() & vbTab & GetCustomDisplayUnit(UnitsFamily.ufTemperature, RefInletTemperatureUnits))
                     End Select
-                ElseIf PumpCategory = PumpCategoryEnum.pcProducerGasCMP Then
+                ElseIf PumpCategory = PumpCategoryEnum.CompressorMap Then
                     ' Compressor maps always use the stored reference inlet values, whatever
                     ' RefInletConditionsType holds.
                     ClipSB.Append(vbTab & RefInletPressure.ToString() & vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPressure, RefInletPressureUnits))
@@ -913,7 +913,7 @@ Partial Friend Class Pump
                 , PumpParams.ppDischargeValve_IsOpeningScheduled, PumpParams.ppDischargeValve_OpeningAngle, PumpParams.ppDischargeValve_ClosingAngle
                 Exit Sub
             Case PumpParams.ppPD_CylindersAreDoubleActing
-                If PumpType = PumpTypeEnum.pumptypeReciprocating Then
+                If PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                     ClipSB.Append(vbTab & (Not PD_CylindersAreDoubleActing).ToString())
                     ClipSB.Append(vbTab & PD_CylinderArrangementText(PD_CylinderArrangement))
 

@@ -20,17 +20,17 @@ Partial Friend Class Pump
             Case eModelDataIDs.Type
                 ' A PumpType not listed here returns Nothing.
                 Select Case PumpType
-                    Case PumpTypeEnum.CompressorFanCurve
+                    Case PumpTypeEnum.PumpTypeCurve
                         Return "Comp./Fan Curve"
-                    Case PumpTypeEnum.VolumetricFlow
+                    Case PumpTypeEnum.PumpTypeVolFlow
                         Return "Vol. Flow"
-                    Case PumpTypeEnum.MassFlow
+                    Case PumpTypeEnum.PumpTypeMassFlow
                         Return "Mass Flow"
-                    Case PumpTypeEnum.FixedHeadRise
+                    Case PumpTypeEnum.PumpTypeFixedHeadRise
                         Return "Fixed Head Rise"
-                    Case PumpTypeEnum.FixedPressureRise
+                    Case PumpTypeEnum.PumpTypeFixedPressureRise
                         Return "Fixed Pressure Rise"
-                    Case PumpTypeEnum.FixedCompressionRatio
+                    Case PumpTypeEnum.PumpTypeFixedCompressionRatio
                         Return "Fixed Compresion Ratio"
                 End Select
             Case eModelDataIDs.CurrentConfig
@@ -61,7 +61,7 @@ Partial Friend Class Pump
                     ' The unit family follows the pump type. In settling slurry mode the slurry
                     ' flow text is appended straight after the unit label, with no separator.
                     Return ToSTR(DesignFlowHead) & " " & Units_Mod.GetCustomDisplayUnit(GetPumpTypeFlowUnitFamily(PumpType), DesignFlowHeadUnits.Trim) & If(SlurryMode() = slurrymodeEnum.slurrymodeSettling, Junction_Mod.SlurryFlowText(SlurryFlowType), "")
-                ElseIf PumpType = PumpTypeEnum.FixedCompressionRatio Then
+                ElseIf PumpType = PumpTypeEnum.PumpTypeFixedCompressionRatio Then
                     ' A fixed compression ratio is dimensionless, so the value is shown without a
                     ' unit even when no units are stored.
                     Return ToSTR(DesignFlowHead)
@@ -175,15 +175,15 @@ Partial Friend Class Pump
                     ' Builds two lines, "Flow: ..." and "Pressure: ...". A flow or pressure type
                     ' outside the two tested values leaves its label empty after the colon.
                     Dim tempStr As String = "Flow: "
-                    If FlowType = FlowTypeEnum.Volumetric Then
+                    If FlowType = FlowTypeEnum.TYPE_VOLFLOW Then
                         tempStr = tempStr & "Vol. Flow Rate" & ", " & Units_Mod.GetCustomDisplayUnit(eUnitFamilyID.QLiq, FlowUnits.Trim)
-                    ElseIf FlowType = FlowTypeEnum.Mass Then
+                    ElseIf FlowType = FlowTypeEnum.TYPE_MASSFLOW Then
                         tempStr = tempStr & "Mass Flow Rate" & ", " & Units_Mod.GetCustomDisplayUnit(eUnitFamilyID.MassFlowGeneric, FlowUnits.Trim)
                     End If
                     tempStr = tempStr & vbNewLine & "Pressure: "
-                    If PressureType = PressureTypeEnum.HeadRise Then
+                    If PressureType = PressureTypeEnum.TYPE_HGL Then
                         tempStr = tempStr & "Head Rise" & ", " & Units_Mod.GetCustomDisplayUnit(eUnitFamilyID.Height, PressureUnits.Trim)
-                    ElseIf PressureType = PressureTypeEnum.PressureRise Then
+                    ElseIf PressureType = PressureTypeEnum.TYPE_PRESSURE Then
                         tempStr = tempStr & "Pressure Rise" & ", " & Units_Mod.GetCustomDisplayUnit(eUnitFamilyID.PressureDifference, PressureUnits.Trim)
                     End If
                     Return tempStr

@@ -64,14 +64,14 @@ Partial Friend Class Pump
         '//Simple -only show current configuration data
 
         Select Case PumpType
-            Case PumpTypeEnum.PumpPoly
+            Case PumpTypeEnum.PumpTypeCurve
                 ' Configurations are indexed from 1, and a CurrentConfig of 0 or below skips all
                 ' config-based lines.
                 If CurrentConfig > 0 Then
                     With mvarPumpConfig(CurrentConfig)
                         '//string view for typeflag plus more than one configuration
                         If ((TypeFlag = 0) And (mvarNumConfigs > 1)) Then
-                            If PumpCategory <> PumpCategoryEnum.PumpCategoryPD Then
+                            If PumpCategory <> PumpCategoryEnum.PositiveDisplacement Then
                                 NumLines = NumLines + 1
                                 poptype(NumLines) = 103
                                 ' Label precedence is config name, then config number when RPM is
@@ -90,7 +90,7 @@ Partial Friend Class Pump
                             End If
                             '/popup box with many configs.
                         ElseIf TypeFlag = 2 Then
-                            If PumpCategory <> PumpCategoryEnum.PumpCategoryPD Then
+                            If PumpCategory <> PumpCategoryEnum.PositiveDisplacement Then
                                 NumLines = NumLines + 1
                                 poptype(NumLines) = 104
                                 popupstr(NumLines) = "All Config. Data (Current="
@@ -149,7 +149,7 @@ Partial Friend Class Pump
                 Else
                     ' PD pumps always report project fluid at the stored inlet pressure and
                     ' temperature, whatever RefInletConditionsType holds.
-                    If PumpCategory = PumpCategoryEnum.PumpCategoryPD Then
+                    If PumpCategory = PumpCategoryEnum.PositiveDisplacement Then
                         NumLines = NumLines + 1
                         popupstr(NumLines) = "Reference Inlet Conditions= Project Fluid @ " _
                                 & RefInletPressure & " " & GetCustomDisplayUnit(engineeringUnitEnum.da, RefInletPressureUnits) _
@@ -175,7 +175,7 @@ Partial Friend Class Pump
                 End If
 
                 ' PD pumps get no stagnation or static rise line.
-                If PumpCategory <> PumpCategoryEnum.PumpCategoryPD Then
+                If PumpCategory <> PumpCategoryEnum.PositiveDisplacement Then
                     NumLines = NumLines + 1
                     poptype(NumLines) = 151
                     If Stagnation = 0 Then
@@ -185,19 +185,19 @@ Partial Friend Class Pump
                     End If
                 End If
 
-            Case PumpTypeEnum.PumpFixedFlow, PumpTypeEnum.PumpSpeced
+            Case PumpTypeEnum.PumpTypeVolFlow, PumpTypeEnum.PumpTypeMassFlow
                 NumLines = NumLines + 1
                 poptype(NumLines) = 102
                 ' The display unit family depends on the type: one family for PumpSpeced and
                 ' another for fixed flow.
                 popupstr(NumLines) = "Fixed Flow= " + ToSTR(DesignFlowHead) + " " + _
-                    GetCustomDisplayUnit(If(PumpType = PumpTypeEnum.PumpSpeced, engineeringUnitEnum.dm, engineeringUnitEnum.dk), DesignFlowHeadUnits)
+                    GetCustomDisplayUnit(If(PumpType = PumpTypeEnum.PumpTypeMassFlow, engineeringUnitEnum.dm, engineeringUnitEnum.dk), DesignFlowHeadUnits)
                 ' In settling slurry mode the flow basis text is appended to the same line.
                 If SlurryMode() = slurrymodeEnum.slurrymodeSettling Then
                     popupstr(NumLines) = popupstr(NumLines) _
                         + " " + AddParen(SlurryFlowText(SlurryFlowType), False)
                 End If
-            Case PumpTypeEnum.PumpFixedHead
+            Case PumpTypeEnum.PumpTypeFixedHeadRise
                 NumLines = NumLines + 1
                 poptype(NumLines) = 102
                 If Stagnation = 0 Then
@@ -207,7 +207,7 @@ Partial Friend Class Pump
                     popupstr(NumLines) = "Fixed Static Pressure Rise= " + ToSTR(DesignFlowHead) + " " + _
                         GetCustomDisplayUnit(engineeringUnitEnum.dp, DesignFlowHeadUnits)
                 End If
-            Case PumpTypeEnum.PumpFixedHeadHead
+            Case PumpTypeEnum.PumpTypeFixedPressureRise
                 NumLines = NumLines + 1
                 poptype(NumLines) = 102
                 If Stagnation = 0 Then
@@ -217,7 +217,7 @@ Partial Friend Class Pump
                     popupstr(NumLines) = "Fixed Static Head Rise= " + ToSTR(DesignFlowHead) + " " + _
                         GetCustomDisplayUnit(engineeringUnitEnum.dl, DesignFlowHeadUnits)
                 End If
-            Case PumpTypeEnum.PumpFixedCompRatio
+            Case PumpTypeEnum.PumpTypeFixedCompressionRatio
                 NumLines = NumLines + 1
                 poptype(NumLines) = 102
                 If Stagnation = 0 Then
@@ -225,7 +225,7 @@ Partial Friend Class Pump
                 Else
                     popupstr(NumLines) = "Fixed Static Compression Ratio= " + ToSTR(DesignFlowHead)
                 End If
-            Case PumpTypeEnum.PumpPositiveDisplacement
+            Case PumpTypeEnum.PumpTypeReciprocatingCompressor
                 NumLines = NumLines + 1
                 poptype(NumLines) = 207
                 ' Concatenating the Boolean prints "True" or "False".
@@ -313,7 +313,7 @@ Partial Friend Class Pump
 
 
         '//Constants for optimzation
-        If mvarOptimizeFlag = OptimizationFlagEnum.SizeOnly And (PumpType = PumpTypeEnum.PumpPoly) Then
+        If mvarOptimizeFlag = OptimizationFlagEnum.SizeOnly And (PumpType = PumpTypeEnum.PumpTypeCurve) Then
             If UnitsExist(DesignFlowHeadUnits) Then
                 NumLines = NumLines + 1
                 poptype(NumLines) = 105
@@ -335,7 +335,7 @@ Partial Friend Class Pump
                 popupstr(NumLines) = "Nominal Efficiency= " + WaterSTPString
             End If
         End If
-        If PumpCategory = PumpCategoryEnum.PumpCategoryPD Then
+        If PumpCategory = PumpCategoryEnum.PositiveDisplacement Then
             NumLines += 1
             poptype(NumLines) = 106
 

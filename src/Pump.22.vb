@@ -17,7 +17,7 @@ Partial Friend Class Pump
         TransWarnFlag_SPCEndOfCurveExceeded = False
         TransWarnFlag_SPCNegativeHeadRegion = False
         'For specific pump types, enforce reasonable variable settings
-        If Me.PumpType <> PumpTypeEnum.genericStandardCurve Then
+        If Me.PumpType <> PumpTypeEnum.PumpTypeCurve Then
             ' Non-standard-curve pumps using Hydraulic Institute viscosity correction always have
             ' their max-efficiency type forced to the GPM basis.
             If Me.ViscosityCorrection = ViscCorrEnum.HydraulicInstitute Then
@@ -76,7 +76,7 @@ Partial Friend Class Pump
         End If
 
         Select Case Me.PumpType
-            Case PumpTypeEnum.genericStandardCurve
+            Case PumpTypeEnum.PumpTypeCurve
         End Select
 
         ' update the Junction Control limit solver Variables and check them against the GSC bound object variables
@@ -128,7 +128,7 @@ Partial Friend Class Pump
 
         ' Compressors and fans always get total temperature and isentropic efficiency, and never
         ' have an integral check valve, whatever was stored.
-        If (Me.PumpCategory = PumpCategoryEnum.PumpCategoryCompressorFan) Then
+        If (Me.PumpCategory = PumpCategoryEnum.Fan) Then
             Me.Stagnation = StagnationEnum.TotalTemp
             Me.ThermalEffType = ThermalEffEnum.ThermalEffTypeIsentropic
             Me.IntegralCheckValve = False
@@ -187,11 +187,11 @@ Partial Friend Class Pump
             Case solverValueTypeEnum.solverValueTypeXTS
                 If Me.TransientExists Then
 
-                    If (Me.PumpType = PumpTypeEnum.genericStandardCurve) And (Me.ControlType = ControlTypeEnum.ctNONE) Then
+                    If (Me.PumpType = PumpTypeEnum.PumpTypeCurve) And (Me.ControlType = ControlTypeEnum.ctNONE) Then
                         SolverValue = Me.SpeedSolver
                         OutVal = SolverValue * 100
                         ReturnUnits = "Percent"
-                    ElseIf (Me.PumpType = PumpTypeEnum.genericStandardCurve) And (Me.ControlType > ControlTypeEnum.ctNONE) Then
+                    ElseIf (Me.PumpType = PumpTypeEnum.PumpTypeCurve) And (Me.ControlType > ControlTypeEnum.ctNONE) Then
 
                         ReturnUnits = Me.ControlUnits
                         Select Case Me.ControlType
@@ -217,23 +217,23 @@ Partial Friend Class Pump
                                 TempVal = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(Me.ParentJctIndex).JctElevation(1), 0)
                                 OutVal = ConvertPressure(SolverValue, "", Me.ControlUnits, TempVal)
                         End Select
-                    ElseIf (Me.PumpType = PumpTypeEnum.VolumetricFlowRate) Then
+                    ElseIf (Me.PumpType = PumpTypeEnum.PumpTypeVolFlow) Then
                         SolverValue = Me.PumpFlowSolver / getDensity()
                         OutVal = SolverValue * Convert_From_CFS(Me.DesignFlowHeadUnits)
                         ReturnUnits = Me.DesignFlowHeadUnits
-                    ElseIf (Me.PumpType = PumpTypeEnum.MassFlowRate) Then
+                    ElseIf (Me.PumpType = PumpTypeEnum.PumpTypeMassFlow) Then
                         SolverValue = Me.PumpFlowSolver
                         OutVal = SolverValue * Convert_from_lbm_s(Me.DesignFlowHeadUnits, -1, -1, -1)
                         ReturnUnits = Me.DesignFlowHeadUnits
-                    ElseIf (Me.PumpType = PumpTypeEnum.ConstantHead) Then
+                    ElseIf (Me.PumpType = PumpTypeEnum.PumpTypeFixedHeadRise) Then
                         SolverValue = Me.HeadRiseSolver
                         OutVal = SolverValue * Convert_From_Feet(Me.DesignFlowHeadUnits)
                         ReturnUnits = Me.DesignFlowHeadUnits
-                    ElseIf (Me.PumpType = PumpTypeEnum.ConstantPressureRise) Then
+                    ElseIf (Me.PumpType = PumpTypeEnum.PumpTypeFixedPressureRise) Then
                         SolverValue = Me.PressureRiseSolver
                         OutVal = ConvertPressure(SolverValue, "", Me.DesignFlowHeadUnits, -1)
                         ReturnUnits = Me.DesignFlowHeadUnits
-                    ElseIf (Me.PumpType = PumpTypeEnum.PositiveDisplacement) Then
+                    ElseIf (Me.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor) Then
                         SolverValue = Me.PressureRiseSolver
                     End If
                 End If
@@ -244,12 +244,12 @@ Partial Friend Class Pump
                         OutVal = SolverValue * 100
                         ReturnUnits = "Percent"
                     Case GSCFlowDrvParamEnum.gscOutput_PumpFlow
-                        If (Me.PumpType = PumpTypeEnum.VolumetricFlowRate) Then
+                        If (Me.PumpType = PumpTypeEnum.PumpTypeVolFlow) Then
                             ' This uses the Location 1 density, while the transient branch above
                             ' uses the average density.
                             SolverValue = Me.PumpFlowSolver / getDensity(1)
                             OutVal = SolverValue * Convert_From_CFS(Me.DesignFlowHeadUnits)
-                        ElseIf (Me.PumpType = PumpTypeEnum.MassFlowRate) Then
+                        ElseIf (Me.PumpType = PumpTypeEnum.PumpTypeMassFlow) Then
                             SolverValue = Me.PumpFlowSolver
                             OutVal = SolverValue * Convert_from_lbm_s(Me.DesignFlowHeadUnits, -1, -1, -1)
                         End If
@@ -534,7 +534,7 @@ Partial Friend Class Pump
         OutVal = False
         ' Trim is allowed only for standard curves with a nonzero current config whose RPM is
         ' positive. The empty branches leave the result False.
-        If PumpType <> PumpTypeEnum.genericStandardCurve Then
+        If PumpType <> PumpTypeEnum.PumpTypeCurve Then
 
         ElseIf CurrentConfig = 0 Then
 
@@ -593,11 +593,11 @@ Partial Friend Class Pump
                 YIndex = 1
 
                 ' Density is read once on the first row and reused for every later row.
-                If (Me.FlowType = FlowTypeEnum.PumpFlowTypeVOLUME) And (LocalDensity < 0) Then
+                If (Me.FlowType = FlowTypeEnum.TYPE_VOLFLOW) And (LocalDensity < 0) Then
                     LocalDensity = getDensity()
                 End If
                 NewXVal = .XValueSolverUnits(RowIndex)
-                If Me.FlowType = FlowTypeEnum.PumpFlowTypeVOLUME Then
+                If Me.FlowType = FlowTypeEnum.TYPE_VOLFLOW Then
                     ' Volume flow times density gives the mass flow the solver works in.
                     NewXVal = NewXVal * LocalDensity
                     localPumpFlow = .XValueSolverUnits(RowIndex) / 0.0022280100000000003
@@ -680,11 +680,11 @@ Partial Friend Class Pump
             For RowIndex = 1 To .NumDataPoints
                 YIndex = 1
 
-                If (Me.FlowType = FlowTypeEnum.PumpFlowTypeVOLUME) And (LocalDensity < 0) Then
+                If (Me.FlowType = FlowTypeEnum.TYPE_VOLFLOW) And (LocalDensity < 0) Then
                     LocalDensity = getDensity()
                 End If
                 NewXVal = .XValueSolverUnits(RowIndex)
-                If Me.FlowType = FlowTypeEnum.PumpFlowTypeVOLUME Then
+                If Me.FlowType = FlowTypeEnum.TYPE_VOLFLOW Then
                     NewXVal = NewXVal * LocalDensity
                 Else
                     ' pump type is mass flow.

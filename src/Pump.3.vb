@@ -214,7 +214,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDNumHeads
                     ' This is a special case where the data is set when the NumHeads is set
                     PD_NumHeads = SourcePump.PD_NumHeads
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -224,7 +224,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDSpeedRPM
                     ' This is a special case where the data is set when the SpeedRPM is set
                     PD_SpeedRPM = SourcePump.PD_SpeedRPM
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -234,7 +234,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDBore
                     ' This is a special case where the data is set when the Bore is set.  Bore also Units
                     PD_Bore = SourcePump.PD_Bore : PD_BoreUnits = SourcePump.PD_BoreUnits
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -244,7 +244,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDStroke
                     ' This is a special case where the data is set when the Stroke is set. Stroke also Units
                     PD_Stroke = SourcePump.PD_Stroke : PD_StrokeUnits = SourcePump.PD_StrokeUnits
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -254,7 +254,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDRodLength
                     ' This is a special case where the data is set when the Rod Length is set. Rod Length also Units
                     PD_RodLength = SourcePump.PD_RodLength : PD_RodLengthUnits = SourcePump.PD_RodLengthUnits
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -274,7 +274,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDCylinderClearance
                     ' This is a special case where the data is set when the Cylinder Clearance is set. Cylinder Clearance also Units
                     PD_ClearanceVolume = SourcePump.PD_ClearanceVolume : PD_ClearanceVolumeUnits = SourcePump.PD_ClearanceVolumeUnits
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -284,7 +284,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDSuctionValveOpenAngle
                     ' This is a special case where the data is set when the Cylinder Clearance is set.
                     SuctionValve_OpeningAngle = SourcePump.SuctionValve_OpeningAngle
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -294,7 +294,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDSuctionValveCloseAngle
                     ' This is a special case where the data is set when the Cylinder Clearance is set.
                     SuctionValve_ClosingAngle = SourcePump.SuctionValve_ClosingAngle
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -304,7 +304,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDDischargeValveOpenAngle
                     ' This is a special case where the data is set when the Cylinder Clearance is set.
                     DischargeValve_OpeningAngle = SourcePump.DischargeValve_OpeningAngle
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -314,7 +314,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDDischargeValveCloseAngle
                     ' This is a special case where the data is set when the Cylinder Clearance is set.
                     DischargeValve_ClosingAngle = SourcePump.DischargeValve_ClosingAngle
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -324,7 +324,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDCrankAngleOffset
                     ' This is a special case where the data is set when the Cylinder Clearance is set.
                     PD_InitialCrankAngleOffset = SourcePump.PD_InitialCrankAngleOffset
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -334,7 +334,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDRodDiameter
                     ' This is a special case where the data is set when the Rod Diameter is set.  Rod Diameter also Units
                     PD_RodDiameter = SourcePump.PD_RodDiameter : PD_RodDiameterUnits = SourcePump.PD_RodDiameterUnits
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -344,7 +344,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDCrankEndClearanceVolume
                     ' This is a special case where the data is set when the Crank End Clearance Volume is set. Crank End Clearance Volume also Units
                     PD_CrankEndClearanceVolume = SourcePump.PD_CrankEndClearanceVolume : PD_CrankEndClearanceVolumeUnits = SourcePump.PD_CrankEndClearanceVolumeUnits
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -354,7 +354,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDCylinderArrangement
                     ' This is a special case where the data is set when the Cylinder Arrangement is set.
                     PD_CylinderArrangement = SourcePump.PD_CylinderArrangement
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -364,7 +364,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPDIsDoubleActing
                     ' This is a special case where the data is set when the Is Double Acting is set.
                     PD_CylindersAreDoubleActing = SourcePump.PD_CylindersAreDoubleActing
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -374,7 +374,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistIsValveTimingEstimated
                     ' This is a special case where the data is set when the Is Valve Timing Estimated is set.
                     isValveTimingEstimated = SourcePump.isValveTimingEstimated
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -384,7 +384,7 @@ Partial Friend Class Pump
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistClearancePercentForValveTimingEstimate
                     ' This is a special case where the data is set when the Clearance Percent For Valve Timing Estimate is set.
                     ClearancePercent_ForValveTimingEstimate = SourcePump.ClearancePercent_ForValveTimingEstimate
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -397,7 +397,7 @@ Partial Friend Class Pump
                     ' Value and units are copied together so the number keeps the units it was
                     ' entered in.
                     PressureRiseUnits_ForValveTimingEstimate = SourcePump.PressureRiseUnits_ForValveTimingEstimate
-                    If SourcePump.PumpType = PumpTypeEnum.pumppositivedisplacement Then
+                    If SourcePump.PumpType = PumpTypeEnum.PumpTypeReciprocatingCompressor Then
                         If Not Me.PumpType = SourcePump.PumpType Then
                             PumpCategory = SourcePump.PumpCategory  'this gets set because we are now using it in CopyDataFrom when the category is set. Thus the intent is to apply the same properties we use there
                             PumpType = SourcePump.PumpType
@@ -502,12 +502,12 @@ Partial Friend Class Pump
                             If Me.ControlType > 0 Then
                                 TempString = Me.ControlUnits
                             Else
-                                If Me.PumpCategory = PumpCategoryEnum.PumpCategoryPD AndAlso Me.PD_FlowrateType <> 0 AndAlso Me.TransientModel = PumpTransientModelEnum.TransientPDMotorDriven Then
+                                If Me.PumpCategory = PumpCategoryEnum.PositiveDisplacement AndAlso Me.PD_FlowrateType <> 0 AndAlso Me.TransientModel = PumpTransientModelEnum.TransientPDMotorDriven Then
                                     ' When the target is PD motor-driven with a non-zero flow rate
                                     ' type, the source's unit is taken only if the source is in
                                     ' the same state; otherwise TempString is not assigned on this
                                     ' path.
-                                    If SourcePump.PumpCategory = PumpCategoryEnum.PumpCategoryPD AndAlso SourcePump.PD_FlowrateType <> 0 AndAlso SourcePump.TransientModel = PumpTransientModelEnum.TransientPDMotorDriven Then
+                                    If SourcePump.PumpCategory = PumpCategoryEnum.PositiveDisplacement AndAlso SourcePump.PD_FlowrateType <> 0 AndAlso SourcePump.TransientModel = PumpTransientModelEnum.TransientPDMotorDriven Then
                                         TempString = SourcePump.TransientData(0).YUnits(1)
                                     End If
                                 Else
@@ -561,8 +561,8 @@ Partial Friend Class Pump
                             If Me.ControlType > 0 Then
                                 TempString = Me.ControlUnits
                             Else
-                                If Me.PumpCategory = PumpCategoryEnum.PumpCategoryPD AndAlso Me.PD_FlowrateType <> 0 AndAlso Me.TransientModel = PumpTransientModelEnum.TransientPDMotorDriven Then
-                                    If SourcePump.PumpCategory = PumpCategoryEnum.PumpCategoryPD AndAlso SourcePump.PD_FlowrateType <> 0 AndAlso SourcePump.TransientModel = PumpTransientModelEnum.TransientPDMotorDriven Then
+                                If Me.PumpCategory = PumpCategoryEnum.PositiveDisplacement AndAlso Me.PD_FlowrateType <> 0 AndAlso Me.TransientModel = PumpTransientModelEnum.TransientPDMotorDriven Then
+                                    If SourcePump.PumpCategory = PumpCategoryEnum.PositiveDisplacement AndAlso SourcePump.PD_FlowrateType <> 0 AndAlso SourcePump.TransientModel = PumpTransientModelEnum.TransientPDMotorDriven Then
                                         TempString = SourcePump.TransientData(1).YUnits(1)
                                     End If
                                 Else

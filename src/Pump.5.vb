@@ -46,7 +46,7 @@ Partial Friend Class Pump
         'get  the optional data from the pump config and fill it in
         'Check for special cases first
         Select Case PumpType
-            Case GlobalDeclarations.PumpTypeEnum.CENTRIFUGAL  'check for spcl
+            Case GlobalDeclarations.PumpTypeEnum.PumpTypeCurve  'check for spcl
                 ' CurrentConfig indexes mvarPumpConfig. A value of 0 or below means no
                 ' configuration is selected.
                 If CurrentConfig > 0 Then
@@ -94,7 +94,7 @@ Partial Friend Class Pump
 
                     End Select
                 End If
-            Case GlobalDeclarations.PumpTypeEnum.FIXEDFLOW, GlobalDeclarations.PumpTypeEnum.FIXEDFLOW_TREND
+            Case GlobalDeclarations.PumpTypeEnum.PumpTypeVolFlow, GlobalDeclarations.PumpTypeEnum.PumpTypeVolFlow
                 If UnitsExist(DesignFlowHeadUnits) Then
                     ' In settling slurry mode the flow type is added to the label. The row keeps
                     ' number 102, the same number used by every fixed-value type below.
@@ -106,19 +106,19 @@ Partial Friend Class Pump
                 Else
                     FoundVar = AddCheckBoxGridRow(GEGrid, "Fixed Flow", unSpecText, 0, 102, "", False, "")
                 End If
-            Case GlobalDeclarations.PumpTypeEnum.FIXEDHEADRISE
+            Case GlobalDeclarations.PumpTypeEnum.PumpTypeFixedHeadRise
                 If UnitsExist(DesignFlowHeadUnits) Then
                     FoundVar = AddCheckBoxGridRow(GEGrid, "Fixed Head Rise", ToSTR(DesignFlowHead) & " " & GetCustomDisplayUnit(GetPumpTypeFlowUnitFamily(PumpType), DesignFlowHeadUnits), 0, 102, "", False, "")
                 Else
                     FoundVar = AddCheckBoxGridRow(GEGrid, "Fixed Head Rise", unSpecText, 0, 102, "", False, "")
                 End If
-            Case GlobalDeclarations.PumpTypeEnum.FIXEDPRESSURERISE_TREND
+            Case GlobalDeclarations.PumpTypeEnum.PumpTypeFixedPressureRise
                 If UnitsExist(DesignFlowHeadUnits) Then
                     FoundVar = AddCheckBoxGridRow(GEGrid, "Fixed Pressure Rise", ToSTR(DesignFlowHead) & " " & GetCustomDisplayUnit(GetPumpTypeFlowUnitFamily(PumpType), DesignFlowHeadUnits), 0, 102, "", False, "")
                 Else
                     FoundVar = AddCheckBoxGridRow(GEGrid, "Fixed Pressure Rise", unSpecText, 0, 102, "", False, "")
                 End If
-            Case GlobalDeclarations.PumpTypeEnum.FIXEDCOMPRESSRATIO_TREND 'single
+            Case GlobalDeclarations.PumpTypeEnum.PumpTypeFixedCompressionRatio 'single
                 ' The compression ratio has no unit, so a positive value counts as set here
                 ' instead of a units check. A ratio of 0 or below shows as Unspecified.
                 If DesignFlowHead > 0 Then
@@ -127,7 +127,7 @@ Partial Friend Class Pump
                     FoundVar = AddCheckBoxGridRow(GEGrid, "Fixed Compression Ratio", unSpecText, 0, 102, "", False, "")
                 End If
 
-            Case GlobalDeclarations.PumpTypeEnum.POSITIVEDISPLACEMENT
+            Case GlobalDeclarations.PumpTypeEnum.PumpTypeReciprocatingCompressor
                 FoundVar = AddCheckBoxGridRow(GEGrid, "Action Type", IIf(Not PD_CylindersAreDoubleActing, "Single-Acting", "Double-Acting"), 0, 207, "", False, "")
                 FoundVar = AddCheckBoxGridRow(GEGrid, "Cylinder Arrangement", PD_CylinderArrangementText(PD_CylinderArrangement), 0, 206, "", False, "")
                 FoundVar = AddCheckBoxGridRow(GEGrid, "Number of Cylinders", ToSTR(PD_NumHeads), 0, 191, "", False, "")
@@ -198,7 +198,7 @@ Partial Friend Class Pump
 
         ' Centrifugal and positive displacement units take their efficiency elsewhere, so only the
         ' fixed-value types get a nominal efficiency row.
-        If (PumpType <> GlobalDeclarations.PumpTypeEnum.CENTRIFUGAL) And Not (PumpType = GlobalDeclarations.PumpTypeEnum.POSITIVEDISPLACEMENT) Then
+        If (PumpType <> GlobalDeclarations.PumpTypeEnum.PumpTypeCurve) And Not (PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeReciprocatingCompressor) Then
             If UnitsExist(NominalEfficiencyUnits) Then
                 FoundVar = AddCheckBoxGridRow(GEGrid, "Nominal Efficiency", ToSTR(NominalEfficiency) & " " & GetCustomDisplayUnit(22, NominalEfficiencyUnits), 0, 128, "", False, "")
             Else
@@ -207,7 +207,7 @@ Partial Friend Class Pump
         End If
 
         'ths stagnation pressure
-        If (PumpType = GlobalDeclarations.PumpTypeEnum.CENTRIFUGAL) OrElse (PumpType = GlobalDeclarations.PumpTypeEnum.FIXEDPRESSURERISE_TREND) OrElse (PumpType = GlobalDeclarations.PumpTypeEnum.FIXEDHEADRISE) OrElse (PumpType = GlobalDeclarations.PumpTypeEnum.FIXEDCOMPRESSRATIO_TREND) Then
+        If (PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCurve) OrElse (PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeFixedPressureRise) OrElse (PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeFixedHeadRise) OrElse (PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeFixedCompressionRatio) Then
             If PumpCategory <> 5 Then
                 ' Stagnation = 0 means stagnation pressure rise. Any other value means static.
                 If Stagnation = 0 Then
@@ -221,7 +221,7 @@ Partial Friend Class Pump
 
         ' Design flow uses the same DesignFlowHead value as the fixed-value rows, under number
         ' 105. It is shown only for centrifugal units when mvarOptimizeFlag is 5.
-        If mvarOptimizeFlag = 5 And PumpType = GlobalDeclarations.PumpTypeEnum.CENTRIFUGAL Then
+        If mvarOptimizeFlag = 5 And PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCurve Then
             'design flow
             If UnitsExist(DesignFlowHeadUnits) Then
                 FoundVar = AddCheckBoxGridRow(GEGrid, "Design Flow Rate", ToSTR(DesignFlowHead) & " " & GetCustomDisplayUnit(GetPumpTypeFlowUnitFamily(PumpType), DesignFlowHeadUnits), 0, 105, "", False, "")
@@ -231,7 +231,7 @@ Partial Friend Class Pump
         End If
 
 
-        If PumpType = GlobalDeclarations.PumpTypeEnum.CENTRIFUGAL Then
+        If PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCurve Then
             'check valve at discharge
             If IntegralCheckValve Then
                 FoundVar = AddCheckBoxGridRow(GEGrid, "Check Valve at Discharge", "Yes", 0, 150, "", False, "")
@@ -263,7 +263,7 @@ Partial Friend Class Pump
 
             ' The piping group is shown only for centrifugal units. Other types show Unspecified
             ' even when PipingGroup holds text.
-            If Not EmptyString(PipingGroup) And PumpType = GlobalDeclarations.PumpTypeEnum.CENTRIFUGAL Then
+            If Not EmptyString(PipingGroup) And PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCurve Then
                 FoundVar = AddCheckBoxGridRow(GEGrid, "Group For Pump Correction", PipingGroup, 0, 183, "", False, "")
             Else
                 FoundVar = AddCheckBoxGridRow(GEGrid, "Group For Pump Correction", unSpecText, 0, 183, "", False, "")

@@ -39,7 +39,7 @@ Partial Friend Class Pump_Form
         ' Compressors never show the impeller row, even when State is True. This must run after
         ' the visibility lines above so it overrides them, and the config name moves up into the
         ' freed impeller slot.
-        If OPT_Type_CompressorMap.Checked OrElse FormJctObj.JPump.PumpCategory = PumpCategoryEnum.Compressor Then
+        If OPT_Type_CompressorMap.Checked OrElse FormJctObj.JPump.PumpCategory = PumpCategoryEnum.CompressorMap Then
             LBL_RPM.Text = "Speed:"
             LBL_RPM.Width = 43
             LBL_ImpellerDia.Visible = False

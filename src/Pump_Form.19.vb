@@ -31,11 +31,11 @@ Partial Class Pump_Form
         Dim submerged = FRM_SubmergedPump.AFTCheckBox.Checked
 
         Dim bmp As New Bitmap(My.Resources.pmpfrm_diagramBlank_306x123)
-        Dim g As Graphics = Graphics.FromImage(bmp)
+        Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
 
         Dim refTemp As New Bitmap(reference)
 
-        Dim refGraphics As Graphics = Graphics.FromImage(refTemp)
+        Dim refGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(refTemp)
 
         ' refUpperSubIn and refUpperSubInActive are shared bitmaps. They are flipped here only to
         ' take upside-down copies for the depth reference, then flipped back at 46-47. Without the
@@ -57,7 +57,7 @@ Partial Class Pump_Form
 
         If OPT_HydroModel_MC.Checked = False And OPT_Category_PAT.Checked = False Then
             Dim freeImg As New Bitmap(My.Resources.pmpfrm_graph4Q)
-            Dim freeImgGraph As Graphics = Graphics.FromImage(freeImg)
+            Dim freeImgGraph As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(freeImg)
             Dim freePanelsize As New Size(38, 35)
             Dim freeQ1 As New Rectangle(New Point(53, 10), freePanelsize)
             Dim freeQ2P As New Rectangle(New Point(14, 10), freePanelsize)
@@ -176,7 +176,7 @@ Partial Class Pump_Form
                     ' TranslateTransform and RotateTransform to the Graphics it is given, and
                     ' those transforms stay on it, so drawing on g would rotate every later layer
                     ' too.
-                    Dim frontLayer As Graphics = Graphics.FromImage(bmp)
+                    Dim frontLayer As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
                     DrawPumpDiagramComponent(frontLayer, pumpDiagramItem.pumpDiagramImpeller, submerged, False) 'draw impeller offset
                     DrawPumpDiagramComponent(g, pumpDiagramItem.pumpDiagramImpellerCover, submerged, False) 'draw alpha layer over impeller as it doesn't have transparency
                 End If
@@ -217,7 +217,7 @@ Partial Class Pump_Form
         End If
 
         If OPT_Category_PAT.Checked = True Then
-            Dim frontLayer As Graphics = Graphics.FromImage(bmp)
+            Dim frontLayer As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
             DrawPumpDiagramComponent(frontLayer, pumpDiagramItem.pumpDiagramImpeller, False, False) 'draw impeller offset
             DrawPumpDiagramComponent(g, pumpDiagramItem.pumpDiagramImpellerCover, False, False) 'draw alpha layer over impeller as it doesn't have transparency
 
@@ -228,7 +228,7 @@ Partial Class Pump_Form
 
         ' The cover goes on after the flow and rotation components so it dims them. The reference
         ' markers and valve then sit above it.
-        Dim frontGraphic As Graphics = Graphics.FromImage(bmp)
+        Dim frontGraphic As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
         If submerged Or hoverTank Then
             frontGraphic.DrawImage(SubCover, 0, 0) 'top level dimmed box at drawn last to provide alpha layer over pump if flowing
         Else
@@ -326,7 +326,7 @@ Partial Class Pump_Form
 
     End Sub
 
-    Private Sub DrawPumpDiagramComponent(ByVal g As Graphics, ByVal component As pumpDiagramItem, ByVal Submerged As Boolean, ByVal Fade As Boolean)
+    Private Sub DrawPumpDiagramComponent(ByVal g As System.Drawing.Graphics, ByVal component As pumpDiagramItem, ByVal Submerged As Boolean, ByVal Fade As Boolean)
 
         Dim TempAlpha As Integer
 
@@ -768,7 +768,7 @@ Partial Class Pump_Form
             Dim SmallRectangle As New Rectangle(0, 0, 20, 3)
             Dim bmp As New Bitmap(20, 3)
 
-            Using g = Graphics.FromImage(bmp)
+            Using g = System.Drawing.Graphics.FromImage(bmp)
                 ' The legend marker becomes a 20 x 3 solid bar in the series colour, replacing the
                 ' default marker.
                 Dim _brush As Brush = New SolidBrush(e.LegendDrawOptions.Color)

@@ -544,7 +544,7 @@ Partial Friend Class Pump_Form
                 Dim JctIndexList(1) As Integer
                 Dim OutputValues(1) As Double
                 JctIndexList(1) = FormJctObj.JctIndex
-                Dim OutputType As pumpsumOutputEnum = If(FormJctObj.JPump.FlowType = 0, pumpsumOutputEnum.VolumetricFlow, pumpsumOutputEnum.MassFlow)
+                Dim OutputType As pumpsumOutputEnum = If(FormJctObj.JPump.FlowType = 0, pumpsumOutputEnum.pumpsumVolumeFlow, pumpsumOutputEnum.pumpsumMassFlow)
                 GetPumpSumOutputVars(1, JctIndexList, OutputValues, OutputType, FormJctObj.JPump.FlowUnits, 0, False, True, -1, False)
                 ' A steady-state flow below 1 puts the slider at the middle of its range instead.
                 ' For example, a Maximum of 250 gives 125.

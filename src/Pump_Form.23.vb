@@ -136,7 +136,7 @@ Partial Class Pump_Form
             arrowType = arrTypeIn
         End Sub
 
-        Public Sub DrawArrow(graphicsObj As Graphics, Optional Dashed As Boolean = False, Optional numArrowTails As Integer = -1, Optional DashSpacing As Integer = -1, Optional rotationDegree As Integer = 1)
+        Public Sub DrawArrow(graphicsObj As System.Drawing.Graphics, Optional Dashed As Boolean = False, Optional numArrowTails As Integer = -1, Optional DashSpacing As Integer = -1, Optional rotationDegree As Integer = 1)
             If arrowType = ArrowTypeEnum.arrowTypeStraight Then
                 If Dashed Then
                     If Not DashSpacing > 0 Then DashSpacing = arrTail.Width

@@ -44,7 +44,7 @@ Partial Friend Class Pump_Form
                     For ConfigIndex = 1 To .NumConfigs
                         With .PumpConfig(ConfigIndex)
                             If OPT_Type_CompressorMap.Checked = True OrElse
-                                   FormJctObj.JPump.PumpCategory = PumpCategoryEnum.PumpCategoryFan Then
+                                   FormJctObj.JPump.PumpCategory = PumpCategoryEnum.Fan Then
                                 If .RPM < 0 Then
                                     ConfigName = "Unspecified Speed"
                                 Else
@@ -91,7 +91,7 @@ Partial Friend Class Pump_Form
             Else
                 With FormJctObj.JPump
                     If OPT_Type_CompressorMap.Checked = True OrElse
-                                  FormJctObj.JPump.PumpCategory = PumpCategoryEnum.PumpCategoryFan Then
+                                  FormJctObj.JPump.PumpCategory = PumpCategoryEnum.Fan Then
                         ' The speed is read back from the speed combo's text, so the speed combo
                         ' must be loaded and selected before this list is built. The "Unspecified"
                         ' labels map to -1 to match configurations stored with a speed of -1.
@@ -259,7 +259,7 @@ Partial Friend Class Pump_Form
                     LoadConfigCombos(ConfigType)
 
                     If OPT_Type_CompressorMap.Checked = True OrElse
-                                     FormJctObj.JPump.PumpCategory = PumpCategoryEnum.PumpCategoryFan Then
+                                     FormJctObj.JPump.PumpCategory = PumpCategoryEnum.Fan Then
                         ' These labels must be built exactly as in LoadConfigCombos, because the
                         ' combo entry is found by its text.
                         If .RPM < 0 Then
@@ -289,7 +289,7 @@ Partial Friend Class Pump_Form
                         CMB_PumpConfig_RPM.SelectedIndex = ComboIndex
                     End If
                     If OPT_Type_CompressorMap.Checked = True OrElse
-                                      FormJctObj.JPump.PumpCategory = PumpCategoryEnum.PumpCategoryFan Then
+                                      FormJctObj.JPump.PumpCategory = PumpCategoryEnum.Fan Then
                         If .IGV_Angle < 0 Then
                             ConfigName = "Unspecified IGV Angle."
                         Else

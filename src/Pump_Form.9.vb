@@ -81,23 +81,23 @@ Partial Friend Class Pump_Form
                 If (.PumpCategory < 0) Then
                     'new model pump-- determine direction by pump type
                     Select Case .PumpType
-                        Case GlobalDeclarations.pumptypeEnum.pumptypeConstantPower
+                        Case GlobalDeclarations.pumptypeEnum.PumpTypeCurve
                             .PumpCategory = 0
-                        Case GlobalDeclarations.pumptypeEnum.pumptypeConstantFlow, GlobalDeclarations.pumptypeEnum.pumptypeConstantMassFlow
+                        Case GlobalDeclarations.pumptypeEnum.PumpTypeVolFlow, GlobalDeclarations.pumptypeEnum.PumpTypeMassFlow
                             .PumpCategory = 1
                         Case Else
                             .PumpCategory = 0
                     End Select
                 End If
                 Select Case .PumpCategory
-                    Case GlobalDeclarations.pumpcategoryEnum.pumpcategoryCentrifugal
+                    Case GlobalDeclarations.pumpcategoryEnum.Centifugal
                         OPT_Category_Centrifugal.Checked = True
                         FRM_CloseVelocity.Left = FRM_Type.Left
                         ' Places the check valve frame under the thermodynamics frame with a 7
                         ' pixel gap. For example, a frame at Top 200 with Height 120 puts it at
                         ' 327.
                         FRM_CloseVelocity.Top = FRM_CompressionThermodynamics.Top + FRM_CompressionThermodynamics.Height + 7
-                    Case GlobalDeclarations.pumpcategoryEnum.pumpcategoryCompressorMap
+                    Case GlobalDeclarations.pumpcategoryEnum.CompressorMap
                         OPT_Category_Centrifugal.Checked = True
                         FRM_CloseVelocity.Left = FRM_Type.Left
                         FRM_CloseVelocity.Top = FRM_CompressionThermodynamics.Top + FRM_CompressionThermodynamics.Height + 7
@@ -107,12 +107,12 @@ Partial Friend Class Pump_Form
                         If (.RatedPumpSpeedRPM > 0) Then
                             TXT_Inert_PumpSpeed.Text = ToSTR(.RatedPumpSpeedRPM)
                         End If
-                    Case GlobalDeclarations.pumpcategoryEnum.pumpcategoryPD
+                    Case GlobalDeclarations.pumpcategoryEnum.PositiveDisplacement
                         OPT_Category_PD.Checked = True
                         ' For PD pumps the piping group frame is hidden unless the feature flag is
                         ' on.
                         If Not EnableMisaVoFeatures Then FRM_PipingGroup.Visible = False
-                    Case GlobalDeclarations.pumpcategoryEnum.pumpcategoryUserDefined
+                    Case GlobalDeclarations.pumpcategoryEnum.MultistageWithTakeoff
 
                         UpstreamJctForTakeoff = .UpstreamJctForTakeoffCalcs
                         DownstreamJctForTakeoff = .DownstreamJctForTakeoffCalcs
@@ -129,9 +129,9 @@ Partial Friend Class Pump_Form
                         End If
 
 
-                    Case GlobalDeclarations.pumpcategoryEnum.pumpcategoryFan
+                    Case GlobalDeclarations.pumpcategoryEnum.Fan
                         OPT_Category_Fan.Checked = True
-                    Case GlobalDeclarations.pumpcategoryEnum.pumpcategoryPAT
+                    Case GlobalDeclarations.pumpcategoryEnum.PAT
                         ' Under SSLEnabled a PAT pump is shown through the centrifugal option.
                         If SSLEnabled Then
                             OPT_Category_Centrifugal.Checked = True
@@ -143,7 +143,7 @@ Partial Friend Class Pump_Form
                 ' CalcPDAccHead checks it again.
                 FRM_PDAccHead.AFTChecked = True
                 FRM_PDAccHead.AFTChecked = False
-                If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.pumpcategoryPD Then
+                If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.PositiveDisplacement Then
                     'PD pump
                     If .CalcPDAccHead Then
                         FRM_PDAccHead.AFTChecked = True
@@ -158,14 +158,14 @@ Partial Friend Class Pump_Form
                 End If
 
                 Select Case .PumpType
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantPower
-                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.pumpcategoryCompressorMap Then
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeCurve
+                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.CompressorMap Then
                             OPT_Type_CompressorMap.Checked = True
                         Else
                             OPT_Type_PumpCurve.Checked = True
                         End If
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantFlow
-                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.pumpcategoryPD Then
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeVolFlow
+                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.PositiveDisplacement Then
                             ' For PD pumps the type frame is hidden, but the fixed quantity option
                             ' below is still checked so the stored type survives a save.
                             FRM_Type.Visible = False
@@ -174,8 +174,8 @@ Partial Friend Class Pump_Form
                         End If
 
                         OPT_Type_VolumetricFlowFixed.Checked = True
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantMassFlow
-                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.pumpcategoryPD Then
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeMassFlow
+                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.PositiveDisplacement Then
                             ClearOptions(FRM_Type)
                             FRM_Type.Visible = False
                         Else
@@ -183,8 +183,8 @@ Partial Friend Class Pump_Form
                         End If
 
                         OPT_Type_MassFlowFixed.Checked = True
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantHeat
-                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.pumpcategoryPD Then
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeFixedHeadRise
+                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.PositiveDisplacement Then
                             ClearOptions(FRM_Type)
                             FRM_Type.Visible = False
                         Else
@@ -192,8 +192,8 @@ Partial Friend Class Pump_Form
                         End If
 
                         OPT_Type_HeadRiseFixed.Checked = True
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantRiseDeltaPressure
-                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.pumpcategoryPD Then
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeFixedPressureRise
+                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.PositiveDisplacement Then
                             ClearOptions(FRM_Type)
                             FRM_Type.Visible = False
                         Else
@@ -201,8 +201,8 @@ Partial Friend Class Pump_Form
                         End If
 
                         OPT_Type_PressureRiseFixed.Checked = True
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantRatioPressure
-                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.pumpcategoryPD Then
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeFixedCompressionRatio
+                        If .PumpCategory = GlobalDeclarations.pumpcategoryEnum.PositiveDisplacement Then
                             ClearOptions(FRM_Type)
                             FRM_Type.Visible = False
                         Else
@@ -265,7 +265,7 @@ Partial Friend Class Pump_Form
                     OPT_StagnationControl_Static.Checked = True
                 End If
                 Select Case .PumpType
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantPower
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeCurve
                         If .ControlType = GlobalDeclarations.pumpcontroltypeEnum.pumpcontrolFixed Then
 
                             OPT_Speed_Fixed.Checked = True
@@ -331,7 +331,7 @@ Partial Friend Class Pump_Form
                             End If
                         End If
 
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantFlow, GlobalDeclarations.pumptypeEnum.pumptypeConstantMassFlow
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeVolFlow, GlobalDeclarations.pumptypeEnum.PumpTypeMassFlow
                         OPT_Speed_Fixed.Checked = True
                         ' For fixed flow pumps a zero or negative speed shows as 100 percent
                         ' rather than blank.
@@ -354,15 +354,15 @@ Partial Friend Class Pump_Form
                             If Temp = False Then
                                 ClearOptions(FRM_Type)
                                 Select Case .PumpType
-                                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantPower
+                                    Case GlobalDeclarations.pumptypeEnum.PumpTypeCurve
                                         OPT_Type_VolumetricFlowFixed.Checked = True
-                                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantFlow
+                                    Case GlobalDeclarations.pumptypeEnum.PumpTypeVolFlow
                                         OPT_Type_VolumetricFlowFixed.Checked = True
-                                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantMassFlow
+                                    Case GlobalDeclarations.pumptypeEnum.PumpTypeMassFlow
                                         OPT_Type_MassFlowFixed.Checked = True
-                                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantHeat
+                                    Case GlobalDeclarations.pumptypeEnum.PumpTypeFixedHeadRise
                                         OPT_Type_HeadRiseFixed.Checked = True
-                                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantRiseDeltaPressure
+                                    Case GlobalDeclarations.pumptypeEnum.PumpTypeFixedPressureRise
                                         OPT_Type_PressureRiseFixed.Checked = True
                                 End Select
                             End If
@@ -383,7 +383,7 @@ Partial Friend Class Pump_Form
                                 TXT_NominalEfficiency.Text = ToSTR(.NominalEfficiency)
                             End If
                         End If
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantHeat, GlobalDeclarations.pumptypeEnum.pumptypeConstantRiseDeltaPressure
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeFixedHeadRise, GlobalDeclarations.pumptypeEnum.PumpTypeFixedPressureRise
                         OPT_Speed_Fixed.Checked = True
                         If UnitsExist(.DesignFlowHeadUnits) Then
                             ' changed from  PreferredUnits[PressureEnum]), to pressureType - otherwise pump Q/P will be converted to pressure/head, and then back to flow/pressure.
@@ -393,7 +393,7 @@ Partial Friend Class Pump_Form
                             If Temp = False Then
                                 ClearOptions(FRM_Type)
                                 Select Case .PumpType
-                                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantPower
+                                    Case GlobalDeclarations.pumptypeEnum.PumpTypeCurve
                                         OPT_Type_PumpCurve.Checked = True
                                 End Select
                             End If
@@ -408,7 +408,7 @@ Partial Friend Class Pump_Form
                                 TXT_NominalEfficiency.Text = ToSTR(.NominalEfficiency)
                             End If
                         End If
-                    Case GlobalDeclarations.pumptypeEnum.pumptypeConstantRatioPressure
+                    Case GlobalDeclarations.pumptypeEnum.PumpTypeFixedCompressionRatio
                         OPT_Speed_Fixed.Checked = True
                         If .DesignFlowHead > 0 Then
                             TXT_AssignedFlowPressure.Text = ToSTR(.DesignFlowHead)
@@ -927,7 +927,7 @@ Partial Friend Class Pump_Form
         ' Common junction data is loaded after all pump-specific fields and before the tab checks
         ' that read them.
         LoadCommonJctData(Me)
-        If FormJctObj.JPump.PumpType = GlobalDeclarations.pumptypeEnum.pumptypeConstantPower Then
+        If FormJctObj.JPump.PumpType = GlobalDeclarations.pumptypeEnum.PumpTypeCurve Then
 
             ' The pump curve graph is drawn only for constant power pumps, with LoadFlag lowered
             ' so the graph update runs as outside a load.

@@ -11,4 +11,13 @@ Friend Module Pump_Mod
         None = 0
     End Enum
 
+    ''' <summary>
+    ''' Thresholds of PumpCtrlState: from FlowStates up a pump controls flow, from PressureStates
+    ''' up it controls a pressure (the solver tests &gt;= 4 and &gt;= 5).
+    ''' </summary>
+    Friend Enum PumpCtrlStates
+        FlowStates = 4
+        PressureStates = 5
+    End Enum
+
 End Module

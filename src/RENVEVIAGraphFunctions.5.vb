@@ -68,7 +68,7 @@ Partial Module AFTGraphFunctions
 
             Case paramValEnum.paramValMin, paramValEnum.paramValMax
                 ' value already set in GetProfileGraphParameterValuesForScenario routine
-                Dim MaxMin As GlobalDeclarations.MaxMinEnum = If(ValueType = paramValEnum.paramValMax, GlobalDeclarations.MaxMinEnum.Max, GlobalDeclarations.MaxMinEnum.Min)
+                Dim MaxMin As GlobalDeclarations.MaxMinEnum = If(ValueType = paramValEnum.paramValMax, GlobalDeclarations.MaxMinEnum.MaxFlag, GlobalDeclarations.MaxMinEnum.MinFlag)
         End Select
 
         ' Values at or below the special output flag are treated as missing and become NaN.

@@ -110,8 +110,8 @@ Partial Module AFTGraphFunctions
             ' The sign is flipped so the value reads as the rise across the machine.
             Dim UserSpecifiedPumpdH As Double = PumpOutputIsNegativeOfPump * OutputArray(PumpJctIndex)
 
-            Dim OpPointString As String = PumpTypeText & " operating point:" & vbTab & CommonNumbers.FormattedNumber(UserSpecifiedFlowRate) & _
-                " " & Instruction.FlowUnits & vbTab & CommonNumbers.FormattedNumber(UserSpecifiedPumpdH) & _
+            Dim OpPointString As String = PumpTypeText & " operating point:" & vbTab & CommonNumbers.FormattedNumber(UserSpecifiedFlowRate, UserSpecifiedFlowRate, UserSpecifiedFlowRate) & _
+                " " & Instruction.FlowUnits & vbTab & CommonNumbers.FormattedNumber(UserSpecifiedPumpdH, UserSpecifiedPumpdH, UserSpecifiedPumpdH) & _
                 " " & Instruction.PressureUnits
             Instruction.CurveExplanation.Append(vbCr & OpPointString & vbCr)
 
@@ -124,7 +124,7 @@ Partial Module AFTGraphFunctions
                 junctionPumpOperatingPointDemand(i) = JctConstant(PumpJctIndex, i) ' Store demands at junction
             Next
             With JctObj(PumpJctIndex).JPump
-                .PumpType = PumpTypeEnum.FIXED_FLOW_PUMP
+                .PumpType = PumpTypeEnum.PumpTypeVolFlow
                 ' The units are set so that DesignFlowHead, assigned per point, is read in the
                 ' plot's flow units.
                 .DesignFlowHeadUnits = Instruction.FlowUnits
@@ -230,8 +230,8 @@ Partial Module AFTGraphFunctions
                     UserSpecifiedFlowRate = JctObj(PumpJctIndex).JPump.DesignFlowHead * JctObj(PumpJctIndex).JPump.NumberParallelPumps
                     UserSpecifiedPumpdH = UserSpecifiedPumpHead
                     Dim DataPointString As String = "Graphed Data Point #" & ComputeLoop & ": Flow = " & _
-                        CommonNumbers.FormattedNumber(UserSpecifiedFlowRate) & " " & Instruction.FlowUnits
-                    DataPointString &= ", Pressure/Head = " & CommonNumbers.FormattedNumber(UserSpecifiedPumpdH) & _
+                        CommonNumbers.FormattedNumber(UserSpecifiedFlowRate, UserSpecifiedFlowRate, UserSpecifiedFlowRate) & " " & Instruction.FlowUnits
+                    DataPointString &= ", Pressure/Head = " & CommonNumbers.FormattedNumber(UserSpecifiedPumpdH, UserSpecifiedPumpdH, UserSpecifiedPumpdH) & _
                         " " & Instruction.PressureUnits
                     Instruction.CurveExplanation.Append(vbCr & DataPointString)
 
@@ -298,15 +298,15 @@ Partial Module AFTGraphFunctions
                             End If
 
                             Instruction.CurveExplanation.Append(vbCr & "  " & PumpTypeText & " piping dH = " & _
-                                    CommonNumbers.FormattedNumber(.PipingdH(ComputeLoop)) & " feet" & _
-                                    ", System piping dH = " & CommonNumbers.FormattedNumber(.dEGL(ComputeLoop)) & " feet")
+                                    CommonNumbers.FormattedNumber(.PipingdH(ComputeLoop), .PipingdH(ComputeLoop), .PipingdH(ComputeLoop)) & " feet" & _
+                                    ", System piping dH = " & CommonNumbers.FormattedNumber(.dEGL(ComputeLoop), .dEGL(ComputeLoop), .dEGL(ComputeLoop)) & " feet")
                             If PumpdH Then
                                 Instruction.CurveExplanation.Append(vbCr & "  " & "Corrected Data Point #" & ComputeLoop & " System Pressure/Head = " & _
-                                        CommonNumbers.FormattedNumber(dEGL) & " " & Instruction.PressureUnits)
+                                        CommonNumbers.FormattedNumber(dEGL, dEGL, dEGL) & " " & Instruction.PressureUnits)
                                 Instruction.CurveExplanation.Append(vbCr & "  (" & PumpTypeText & " correction Pressure/Head = " & _
-                                        CommonNumbers.FormattedNumber(.PipingdH(ComputeLoop)) & " " & Instruction.PressureUnits & _
+                                        CommonNumbers.FormattedNumber(.PipingdH(ComputeLoop), .PipingdH(ComputeLoop), .PipingdH(ComputeLoop)) & " " & Instruction.PressureUnits & _
                                         " at flow = " & _
-                                        CommonNumbers.FormattedNumber(.FlowPoint(ComputeLoop)) & _
+                                        CommonNumbers.FormattedNumber(.FlowPoint(ComputeLoop), .FlowPoint(ComputeLoop), .FlowPoint(ComputeLoop)) & _
                                         " " & Instruction.FlowUnits & ")")
                             End If
                         End With 'pump station data
@@ -336,10 +336,10 @@ Partial Module AFTGraphFunctions
                             JctConstant(PumpJctIndex, I) = junctionPumpOperatingPointDemand(I)
                         Next
 
-                        JctObj(PumpJctIndex).JPump.PumpType = PumpTypeEnum.COMPRESSOR
+                        JctObj(PumpJctIndex).JPump.PumpType = PumpTypeEnum.PumpTypeCurve
                         UserSpecifiedPumpHead = CompressorDP(PumpJctIndex, VFlowStep * TotalMassFlow, True, StartingSpeed) * PressureUnitsFactor
 
-                        JctObj(PumpJctIndex).JPump.PumpType = PumpTypeEnum.FIXED_FLOW_PUMP
+                        JctObj(PumpJctIndex).JPump.PumpType = PumpTypeEnum.PumpTypeVolFlow
                         MaxHead = CommonNumbers.Maximum(UserSpecifiedPumpHead, MaxHead)
                         If UserSpecifiedPumpHead < 0 Then UserSpecifiedPumpHead = 0
                     End If

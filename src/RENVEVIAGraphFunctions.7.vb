@@ -192,9 +192,9 @@ Partial Module AFTGraphFunctions
 
                     End If
 
-                    Line = "Graphed Data Point #" & i & " " & PumpTypeText & " Flow = " & FormattedNumber(Flow) & " " & Instruction.FlowUnits
+                    Line = "Graphed Data Point #" & i & " " & PumpTypeText & " Flow = " & FormattedNumber(Flow, Flow, Flow) & " " & Instruction.FlowUnits
 
-                    Line = Line & ", " & PumpTypeText & " Pressure/Head = " & FormattedNumber(Pressure) & " " & Instruction.PressureUnits
+                    Line = Line & ", " & PumpTypeText & " Pressure/Head = " & FormattedNumber(Pressure, Pressure, Pressure) & " " & Instruction.PressureUnits
 
                     Instruction.CurveExplanation.Append(vbCr & Line)
 
@@ -213,14 +213,14 @@ Partial Module AFTGraphFunctions
                         ' converted pressure.
                         CorrectedPressure = Pressure - (PumpStationPipinghDPForPump * PressureConversion)
 
-                        Line = "  " & PumpTypeText & " Station Piping Loss = " & FormattedNumber(PumpStationPipinghDPForPump) & " psid (" & FormattedNumber(PumpStationPipinghDPForPump * PressureConversion) & " " & Instruction.PressureUnits
-                        Line = Line & ") @ " & FormattedNumber(Flow * FlowConversion) & " lbm/s (" & FormattedNumber(Flow) & " " & Instruction.FlowUnits
+                        Line = "  " & PumpTypeText & " Station Piping Loss = " & FormattedNumber(PumpStationPipinghDPForPump, PumpStationPipinghDPForPump, PumpStationPipinghDPForPump) & " psid (" & FormattedNumber(PumpStationPipinghDPForPump * PressureConversion, PumpStationPipinghDPForPump * PressureConversion, PumpStationPipinghDPForPump * PressureConversion) & " " & Instruction.PressureUnits
+                        Line = Line & ") @ " & FormattedNumber(Flow * FlowConversion, Flow * FlowConversion, Flow * FlowConversion) & " lbm/s (" & FormattedNumber(Flow, Flow, Flow) & " " & Instruction.FlowUnits
                         Line = Line & ")"
                         Instruction.CurveExplanation.Append(vbCr & Line)
 
-                        Line = "  Corrected Data Point #" & i & " " & PumpTypeText & " Flow = " & FormattedNumber(Flow) & " " & Instruction.FlowUnits
+                        Line = "  Corrected Data Point #" & i & " " & PumpTypeText & " Flow = " & FormattedNumber(Flow, Flow, Flow) & " " & Instruction.FlowUnits
 
-                        Line = Line & ", " & PumpTypeText & " Pressure/Head = " & FormattedNumber(CorrectedPressure) & " " & Instruction.PressureUnits
+                        Line = Line & ", " & PumpTypeText & " Pressure/Head = " & FormattedNumber(CorrectedPressure, CorrectedPressure, CorrectedPressure) & " " & Instruction.PressureUnits
 
                         Instruction.CurveExplanation.Append(vbCr & Line)
                     End If

@@ -148,23 +148,23 @@ Partial Module AFTGraphFunctions
             ReDim flows(MaxJctIndex)
             Select Case Instruction.FlowType
                 Case GlobalDeclarations.FlowTypeEnum.TYPE_VOLFLOW
-                    GetJctOutputVars(flows, OutputParameterTypeEnum.PumpFlowI, Instruction.FlowUnits, 0, True, defData:=True)
+                    GetJctOutputVars(flows, OutputParameterTypeEnum.PumpFlowI, Instruction.FlowUnits, 0, True)
                 Case GlobalDeclarations.FlowTypeEnum.TYPE_MASSFLOW
-                    GetJctOutputVars(flows, OutputParameterTypeEnum.PumpFlowM, Instruction.FlowUnits, 0, True, defData:=True)
+                    GetJctOutputVars(flows, OutputParameterTypeEnum.PumpFlowM, Instruction.FlowUnits, 0, True)
             End Select
             CurveFlowValues = flows(WorkingData.PumpIndex)
-            RelationshipText &= vbTab & FormattedNumber(CurveFlowValues) & " " & Instruction.FlowUnits
+            RelationshipText &= vbTab & FormattedNumber(CurveFlowValues, CurveFlowValues, CurveFlowValues) & " " & Instruction.FlowUnits
 
             Select Case Instruction.PressureType
                 Case GlobalDeclarations.PressureTypeEnum.TYPE_HGL
-                    GetJctOutputVars(pressures, OutputParameterTypeEnum.head, Instruction.PressureUnits, 0, True, defData:=True)
+                    GetJctOutputVars(pressures, OutputParameterTypeEnum.head, Instruction.PressureUnits, 0, True)
                 Case GlobalDeclarations.PressureTypeEnum.TYPE_PRESSURE
-                    GetJctOutputVars(pressures, OutputParameterTypeEnum.Pressure, Instruction.PressureUnits, 0, True, defData:=True)
+                    GetJctOutputVars(pressures, OutputParameterTypeEnum.Pressure, Instruction.PressureUnits, 0, True)
             End Select
             CurveDPValues = -pressures(WorkingData.PumpIndex)
-            RelationshipText &= vbTab & FormattedNumber(CurveDPValues) & " " & Instruction.PressureUnits
+            RelationshipText &= vbTab & FormattedNumber(CurveDPValues, CurveDPValues, CurveDPValues) & " " & Instruction.PressureUnits
 
-            RelationshipText &= vbTab & "Percent of total flow = " & FormattedNumber(WorkingData.FlowSplitFactor * 100)
+            RelationshipText &= vbTab & "Percent of total flow = " & FormattedNumber(WorkingData.FlowSplitFactor * 100, WorkingData.FlowSplitFactor * 100, WorkingData.FlowSplitFactor * 100)
             Instruction.CurveExplanation.Append(vbCr & RelationshipText)
         Next PumpTag
         Instruction.CurveExplanation.AppendLine()
@@ -205,8 +205,8 @@ Partial Module AFTGraphFunctions
                         ' split of 0.25 and base flow 40, the pump flow is 20.
                         PumpFlow = (.FlowSplitFactor * NumPumpsInCurve) * (BaseFlow)
                         RelationshipText = PumpTypeText & " " & JctObj(.PumpIndex).NumberAndName(True, 1, True)
-                        RelationshipText &= ", Flow =" & FormattedNumber(PumpFlow) & " " & Instruction.FlowUnits
-                        RelationshipText &= ", Pressure/Head =" & FormattedNumber(.DP) & " " & Instruction.PressureUnits
+                        RelationshipText &= ", Flow =" & FormattedNumber(PumpFlow, PumpFlow, PumpFlow) & " " & Instruction.FlowUnits
+                        RelationshipText &= ", Pressure/Head =" & FormattedNumber(.DP, .DP, .DP) & " " & Instruction.PressureUnits
                         Instruction.CurveExplanation.Append(vbCr & RelationshipText)
                         If GlobalDeclarations.EnableMisaVoFeatures And ShowCorrected Then
                             ' The station piping loss is looked up at this pump's mass flow in
@@ -214,8 +214,8 @@ Partial Module AFTGraphFunctions
                             StationLossdP = Instruction.GetPumpStationData(PumpTag).PumpStationPipingdP.GetInterpolatedValue((.FlowSplitFactor * NumPumpsInCurve) * (BaseFlow) * .FactorFlowToMDot, 1, True, False, 0)
                             .DP = .DP - StationLossdP * .FactorDPFromPSID
                             CompositeCorrectedDP = CompositeCorrectedDP + .DP
-                            RelationshipText = "  " & PumpTypeText & " Station Piping Loss = " & FormattedNumber(StationLossdP) & " psid (" & FormattedNumber(StationLossdP * .FactorDPFromPSID) & " " & Instruction.PressureUnits
-                            RelationshipText &= ") @ " & FormattedNumber(PumpFlow * .FactorFlowToMDot) & " lbm/s (" & FormattedNumber(PumpFlow) & " " & Instruction.FlowUnits & ")"
+                            RelationshipText = "  " & PumpTypeText & " Station Piping Loss = " & FormattedNumber(StationLossdP, StationLossdP, StationLossdP) & " psid (" & FormattedNumber(StationLossdP * .FactorDPFromPSID, StationLossdP * .FactorDPFromPSID, StationLossdP * .FactorDPFromPSID) & " " & Instruction.PressureUnits
+                            RelationshipText &= ") @ " & FormattedNumber(PumpFlow * .FactorFlowToMDot, PumpFlow * .FactorFlowToMDot, PumpFlow * .FactorFlowToMDot) & " lbm/s (" & FormattedNumber(PumpFlow, PumpFlow, PumpFlow) & " " & Instruction.FlowUnits & ")"
                             Instruction.CurveExplanation.Append(vbCr & RelationshipText)
                         End If
                     End With
@@ -238,12 +238,12 @@ Partial Module AFTGraphFunctions
                         BaseFlow = NumPumpsInCurve * BaseFlow
                 End Select
 
-                RelationshipText = "Graphed Data Point #" & i & " Composite " & PumpTypeText & " Flow = " & FormattedNumber(BaseFlow)
-                RelationshipText &= vbCr & "Graphed Data Point #" & i & " Composite " & PumpTypeText & " Pressure/Head = " & FormattedNumber(CompositeDP)
+                RelationshipText = "Graphed Data Point #" & i & " Composite " & PumpTypeText & " Flow = " & FormattedNumber(BaseFlow, BaseFlow, BaseFlow)
+                RelationshipText &= vbCr & "Graphed Data Point #" & i & " Composite " & PumpTypeText & " Pressure/Head = " & FormattedNumber(CompositeDP, CompositeDP, CompositeDP)
                 Instruction.CurveExplanation.Append(vbCr & RelationshipText)
                 If ShowCorrected Then
-                    RelationshipText = "  Corrected Data Point #" & i & " Composite " & PumpTypeText & " Flow = " & FormattedNumber(CurveFlowValues) & " " & Instruction.FlowUnits
-                    RelationshipText &= ", " & PumpTypeText & " Pressure/Head = " & FormattedNumber(CompositeCorrectedDP) & " " & Instruction.PressureUnits
+                    RelationshipText = "  Corrected Data Point #" & i & " Composite " & PumpTypeText & " Flow = " & FormattedNumber(CurveFlowValues, CurveFlowValues, CurveFlowValues) & " " & Instruction.FlowUnits
+                    RelationshipText &= ", " & PumpTypeText & " Pressure/Head = " & FormattedNumber(CompositeCorrectedDP, CompositeCorrectedDP, CompositeCorrectedDP) & " " & Instruction.PressureUnits
                     Instruction.CurveExplanation.Append(vbCr & RelationshipText)
                 End If
                 Instruction.CurveExplanation.AppendLine()
@@ -338,7 +338,7 @@ Partial Module AFTGraphFunctions
             With WorkingData
                 Dim dP As Single = CompressorDP(.PumpIndex, 0, True, .Speed)
                 ShowValues(PumpTag) = dP
-                AddStr.Append(vbCr & vbLf & vbTab & JctObj(.PumpIndex).NumberAndName(True, 1, True) & "  " & FormattedNumber(dP) & " psid (" & FormattedNumber(dP * .FactorDPFromPSID) & ")")
+                AddStr.Append(vbCr & vbLf & vbTab & JctObj(.PumpIndex).NumberAndName(True, 1, True) & "  " & FormattedNumber(dP, dP, dP) & " psid (" & FormattedNumber(dP * .FactorDPFromPSID, dP * .FactorDPFromPSID, dP * .FactorDPFromPSID) & ")")
                 MaxPressureHead = CommonNumbers.Maximum(MaxPressureHead, dP)
             End With
         Next PumpTag

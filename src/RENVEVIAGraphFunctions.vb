@@ -264,7 +264,7 @@ Partial Module AFTGraphFunctions
             For Each PipeIndex As Integer In StandardInstruction.ProfilePlotFlowPathByGroupName(PathName).PipeIndices
                 ' Maps the pipe number to its index in the output file, so the file for
                 ' ScenarioIndex must already be open.
-                Dim TransOutIndex As Integer = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, PipeObj.Item(PipeIndex).Number, 0)
+                Dim TransOutIndex As Integer = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, PipeObj(PipeIndex).Number, 0)
                 If TransOutFile.PipeTransWHOutType(TransOutIndex) <> PipeOutputTypeEnum.pipeOutputSegment And StandardInstruction.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.Output Then
                     FORMGraph.ScenarioIDXsExisting.Remove(ScenarioIndex)
                     FORMGraph.ErrorMessages.Add("The path for scenario " & ScenarioMgr.Scenario(ScenarioIndex).Name & " cannot be plotted because at least one selected pipe has incomplete Output File information." & vbNewLine &
@@ -274,7 +274,7 @@ Partial Module AFTGraphFunctions
                 ' App 9 also accepts all-nodes output. Any other output type passes only for the
                 ' current scenario and a pipe with exactly one length segment.
                 If GetAppNumber() = 9 AndAlso TransOutFile.PipeTransWHOutType(TransOutIndex) <> PipeOutputTypeEnum.pipeOutputSegment AndAlso TransOutFile.PipeTransWHOutType(TransOutIndex) <> PipeOutputTypeEnum.pipeAllNodes Then
-                    If ScenarioMgr.CurrentNumber <> ScenarioIndex OrElse PipeObj.Item(PipeIndex).NumLengthSegments <> 1 Then
+                    If ScenarioMgr.CurrentNumber <> ScenarioIndex OrElse PipeObj(PipeIndex).NumLengthSegments <> 1 Then
                         FORMGraph.ScenarioIDXsExisting.Remove(ScenarioIndex)
                         FORMGraph.ErrorMessages.Add("The path for scenario " & ScenarioMgr.Scenario(ScenarioIndex).Name & " cannot be plotted because at least one selected pipe has incomplete Output File information." & vbNewLine &
                                     "To change the Output Stations for these pipes, go to Analysis Setup -> Pipe Sectioning and Output -> Output Pipe Stations.")

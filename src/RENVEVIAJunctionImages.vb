@@ -584,7 +584,7 @@ Public Class RENVEVIAJunctionImages
             NewY = Convert.ToInt32(Math.Floor((bmDest.Height - NewHeight) / 2))
         End If
 
-        Using grDest As Graphics = Graphics.FromImage(bmDest)
+        Using grDest As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmDest)
             With grDest
                 .CompositingQuality = CompositingQuality.HighQuality
                 .InterpolationMode = InterpolationMode.HighQualityBicubic
@@ -679,8 +679,8 @@ Public Class RENVEVIAJunctionImages
 
     Friend Function DrawText(b As Bitmap, rot As RotateFlipType, props As ImageProp) As Bitmap
         ' The text is drawn onto b itself, which is then returned.
-        Dim g As Graphics
-        g = Graphics.FromImage(b)
+        Dim g As System.Drawing.Graphics
+        g = System.Drawing.Graphics.FromImage(b)
         DrawString(g, b, props.Point, props.Text, props.Font, rot)
         Return b
     End Function
@@ -696,7 +696,7 @@ Public Class RENVEVIAJunctionImages
         Return foreColor
     End Function
 
-    Public Sub DrawString(ByVal g As Graphics, ByVal b As Bitmap, ByVal Center As PointF, ByVal s As String, ByVal ft As Font, ByVal r As RotateFlipType)
+    Public Sub DrawString(ByVal g As System.Drawing.Graphics, ByVal b As Bitmap, ByVal Center As PointF, ByVal s As String, ByVal ft As Font, ByVal r As RotateFlipType)
         Dim textSize As SizeF = New SizeF(g.MeasureString(s, ft))
         Dim format As StringFormat = New StringFormat()
         format.Alignment = StringAlignment.Center
@@ -786,8 +786,8 @@ Public Class RENVEVIAJunctionImages
         map.NewColor = c
         Dim maps As ColorMap() = {map}
         attributes.SetRemapTable(maps, ColorAdjustType.Bitmap)
-        Dim g As Graphics
-        g = Graphics.FromImage(b)
+        Dim g As System.Drawing.Graphics
+        g = System.Drawing.Graphics.FromImage(b)
         ' The bitmap is drawn onto itself through the remap, and the same instance is returned.
         g.DrawImage(bmp, rect, 0, 0, width, height, GraphicsUnit.Pixel, attributes)
 

@@ -582,19 +582,19 @@ Partial Friend Class ReliefValve
 
             Select Case mvarBaseAreaType
 
-                Case BaseAreaTypeEnum.BaseAreaTypeSpecified 'via direct entry
+                Case BaseAreaTypeEnum.baseareaUserArea 'via direct entry
                     If UnitsExist(mvarBaseAreaUnits) Then
                         BaseArea = mvarBaseAreaValue * Convert_To_Feet_Squared(mvarBaseAreaUnits)
                     End If
 
-                Case BaseAreaTypeEnum.BaseAreaTypeDiaSpec
+                Case BaseAreaTypeEnum.baseareaUserDiameter
                     If UnitsExist(mvarBaseAreaUnits) Then
                         ' This is the area of a circle from a diameter in feet, so a 1 ft diameter
                         ' gives 0.7854 sq ft.
                         BaseArea = 3.1415927 / 4 * (mvarBaseAreaValue * Convert_To_Feet(mvarBaseAreaUnits)) ^ 2
                     End If
 
-                Case BaseAreaTypeEnum.BaseAreaTypePipeDownstream, BaseAreaTypeEnum.BaseAreaTypePipeDownstreamRed
+                Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
                     ' Downstream base area always comes from the junction's first pipe.
                     TempJctPipeNum = System.Math.Abs(JctObj(JctNum).PipeNumber(1))
                     TempJctPipeIndex = PipeIndexFromTag(TempJctPipeNum)
@@ -612,7 +612,7 @@ Partial Friend Class ReliefValve
                     mvarBaseAreaValue = 0
                     mvarBaseAreaUnits = "None"
 
-                Case BaseAreaTypeEnum.BaseAreaTypePipeUpstream, BaseAreaTypeEnum.BaseAreaTypePipeUpstreamRed
+                Case BaseAreaTypeEnum.baseareaUpstream, BaseAreaTypeEnum.baseareaUpstreamReduced
                     ' Upstream base area uses the second pipe when the junction has more than one,
                     ' otherwise the first.
                     If JctObj(JctNum).NumberOfPipes > 1 Then

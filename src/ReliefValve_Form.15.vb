@@ -468,9 +468,9 @@ AfterConstantsButtonFlash:
        ' Both handlers write PressureType from the Head option, so either handler leaves the same
        ' value.
        If OPT_PressureControlType_Head.Checked Then
-           FormJctObj.JReliefValve.PressureType = PressureTypeEnum.Head
+           FormJctObj.JReliefValve.PressureType = PressureTypeEnum.TYPE_HGL
        Else
-           FormJctObj.JReliefValve.PressureType = PressureTypeEnum.Pressure
+           FormJctObj.JReliefValve.PressureType = PressureTypeEnum.TYPE_PRESSURE
        End If
 
 
@@ -529,9 +529,9 @@ AfterConstantsButtonFlash:
        ConfigureReliefValveControls(False)
 
        If OPT_PressureControlType_Head.Checked Then
-           FormJctObj.JReliefValve.PressureType = PressureTypeEnum.Head
+           FormJctObj.JReliefValve.PressureType = PressureTypeEnum.TYPE_HGL
        Else
-           FormJctObj.JReliefValve.PressureType = PressureTypeEnum.Pressure
+           FormJctObj.JReliefValve.PressureType = PressureTypeEnum.TYPE_PRESSURE
        End If
 
        'Update the curve data grids. (Added 08/28/2012)

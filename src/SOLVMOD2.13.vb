@@ -346,7 +346,7 @@ Partial Module SOLVMOD2
                 End If
             End If
         Next
-        If SolverError <= SolverErrorEnum.NO_ERROR_MSG Then Exit Sub
+        If SolverError <= SolverErrorEnum.NO_ERRORS Then Exit Sub
     End Sub
 
     Friend Sub ReCalcFlowGroups(FlowGroupTypeMin As SolverLegObject.leggroupEnum,

@@ -363,7 +363,7 @@ Partial Module SOLVMOD2
             For i = 1 To ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypePump)
                 j = JctPump(i).JctIndex
                 With JctObj(j).JPump
-                    If .PumpType = PumpTypeEnum.JUNCTION_PUMP And UnitsExist(.PressureUnits) And UnitsExist(.FlowUnits) Then
+                    If .PumpType = PumpTypeEnum.PumpTypeCurve And UnitsExist(.PressureUnits) And UnitsExist(.FlowUnits) Then
                         'solve with the coefficients from the third quadrant
                         If .PumpConfig(.CurrentConfig).CurveFitType = CurveFitEnum.THIRD_QUADRANT_DIMENSIONLESS_COEFFICIENTS Then
                             'Loop through the coefficients

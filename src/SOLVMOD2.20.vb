@@ -15,7 +15,7 @@ Partial Module SOLVMOD2
         Dim RV As ReliefValve
 
         ' Any other junction type returns with Cv untouched.
-        If JctObj(JctIndex).JctType <> JunctionTypeEnum.jReliefValve Then Exit Sub
+        If JctObj(JctIndex).JctType <> JunctionTypeEnum.RELIEF_VALVE Then Exit Sub
 
 
         RV = JctObj(JctIndex).JReliefValve
@@ -88,7 +88,7 @@ Partial Module SOLVMOD2
                               Optional ByRef XtB As Double = 0.0#, Optional ByRef XtA As Double = 0.0#)
         Dim RV As ReliefValve
 
-        If JctObj(JctIndex).JctType <> JunctionTypeEnum.jReliefValve Then Exit Sub
+        If JctObj(JctIndex).JctType <> JunctionTypeEnum.RELIEF_VALVE Then Exit Sub
 
         RV = JctObj(JctIndex).JReliefValve
 
@@ -158,9 +158,9 @@ Partial Module SOLVMOD2
             ' KLJ_Up...FlowPositive helper applies.
             If PipeObj(Pipe).JctIndexAtPipeEnd(1) = jct Then
                 Select Case JctObj(jct).JctType
-                    Case JunctionTypeEnum.jNotRquired
+                    Case JunctionTypeEnum.BRANCH
                         tmpKFactor = KLJ_UpJctFlowPositive(Pipe)
-                    Case JunctionTypeEnum.jTee, JunctionTypeEnum.jWye
+                    Case JunctionTypeEnum.TEE_AND_WYE, JunctionTypeEnum.TEE_AND_WYE
                         tmpKFactor = KLJ_UpJctFlowPositive(Pipe)
                         ' Static pressure boundary terms are added only when a boundary angle is
                         ' set. At this end the momentum-mixing term replaces the static-pressure
@@ -176,7 +176,7 @@ Partial Module SOLVMOD2
                                 End If
                             End If
                         End If
-                    Case JunctionTypeEnum.jSpray
+                    Case JunctionTypeEnum.SPRAY
                         UpdateSprayJcts_Arrow()
                         tmpKFactor = KLJ_UpJctFlowPositive(Pipe)
                         ' The spray loss is added only when the spray has a single open leg and is
@@ -199,7 +199,7 @@ Partial Module SOLVMOD2
                             End If
                         End If
 
-                    Case JunctionTypeEnum.jControlValve
+                    Case JunctionTypeEnum.CONTROL_VALVE
                         With JctObj(jct).JControlValve
                             ' For ValveType 3, K is zero under either special condition; otherwise
                             ' the loss comes from FindKFactor with loss type 3.
@@ -225,18 +225,18 @@ Partial Module SOLVMOD2
                             End If
 
                         End With
-                    Case JunctionTypeEnum.jGenComp
+                    Case JunctionTypeEnum.GENCOMP
                         With JctObj(jct).JGenComp
                             tmpKFactor = FindKFactor(jct, .LossType, .FlowType, mdot, _
                                         DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
                         End With
-                    Case JunctionTypeEnum.jHeatExch
+                    Case JunctionTypeEnum.HEAT_EXCH
                         With JctObj(jct).JHeatExch
                             tmpKFactor = FindKFactor(jct, .LossType, .FlowType, mdot, _
                                         DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
                         End With
 
-                    Case JunctionTypeEnum.jCheckValve
+                    Case JunctionTypeEnum.CHECK_VALVE
                         With JctObj(jct).JCheckValve
                             If .LossType = 0 Or .LossType = 7 Then
                                 tmpKFactor = K_From_Cv_Or_Kv_Arrow(jct, mdot)
@@ -245,7 +245,7 @@ Partial Module SOLVMOD2
                                             mdot, DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
                             End If
                         End With
-                    Case JunctionTypeEnum.jReliefValve
+                    Case JunctionTypeEnum.RELIEF_VALVE
                         Dim RV As ReliefValve = JctObj(jct).JReliefValve
 
                         Select Case RV.ValveType
@@ -271,7 +271,7 @@ Partial Module SOLVMOD2
                         End Select
 
                         RV = Nothing
-                    Case JunctionTypeEnum.jOrifice
+                    Case JunctionTypeEnum.ORIFICE
                         With JctObj(jct).JOrifice
                             If .LossType = 0 Or .LossType = 14 Then
                                 tmpKFactor = FindKFactorOrifice(jct, mdot, DownPipe)
@@ -283,7 +283,7 @@ Partial Module SOLVMOD2
 
                     Case JunctionTypeEnum.jHose
                         tmpKFactor = 0.0#
-                    Case JunctionTypeEnum.jScreen
+                    Case JunctionTypeEnum.SCREEN_LOSS
                         With JctObj(jct).JScreen
                             tmpKFactor = FindKFactor(jct, .LossType, .FlowType, mdot, _
                                         DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
@@ -295,14 +295,14 @@ Partial Module SOLVMOD2
                         ' branches always pass False.
                         tmpKFactor = FindTeeLoss(jct, Pipe, TimeStep, TimeStep >= 0)
 
-                    Case JunctionTypeEnum.jDoubleThreeWayValve
+                    Case JunctionTypeEnum.THREE_WAY_VALVE
                         ' The K is chosen by which leg Pipe is. Any other leg leaves K at zero.
                         If Pipe = JctObj(jct).PipeIndex(2) Then
                             tmpKFactor = JctObj(jct).JThreeWayValve.K1Solver
                         ElseIf Pipe = JctObj(jct).PipeIndex(3) Then
                             tmpKFactor = JctObj(jct).JThreeWayValve.K2Solver
                         End If
-                    Case JunctionTypeEnum.jValve
+                    Case JunctionTypeEnum.VALVE
                         With JctObj(jct).JValve
                             ' This test must come before the 0-or-7 test, which would otherwise
                             ' take LossType 0 to the Cv/Kv path.
@@ -317,7 +317,7 @@ Partial Module SOLVMOD2
                                         DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
                             End If
                         End With
-                    Case JunctionTypeEnum.jVenturi
+                    Case JunctionTypeEnum.VENTURI
                         With JctObj(jct).JVenturi
                             If .LossType = 0 Then
                                 tmpKFactor = FindKFactorOrifice(jct, mdot, DownPipe)
@@ -327,7 +327,7 @@ Partial Module SOLVMOD2
                             End If
 
                         End With
-                    Case JunctionTypeEnum.jElbow
+                    Case JunctionTypeEnum.ELBOW
                         With JctObj(jct).JElbow
                             ' Miller's smooth-bend loss is used only for ElbowType 0 with R_D from
                             ' 0.5 up to, but not including, 1. Every other elbow uses the constant
@@ -348,9 +348,9 @@ Partial Module SOLVMOD2
                 ' control valves, components, heat exchangers, hoses, screens, elbows, venturis
                 ' and three-way valves give zero.
                 Select Case JctObj(jct).JctType
-                    Case JunctionTypeEnum.jNotRquired
+                    Case JunctionTypeEnum.BRANCH
                         tmpKFactor = KLJ_DownJctFlowPositive(Pipe)
-                    Case JunctionTypeEnum.jTee, JunctionTypeEnum.jWye
+                    Case JunctionTypeEnum.TEE_AND_WYE, JunctionTypeEnum.TEE_AND_WYE
                         tmpKFactor = KLJ_DownJctFlowPositive(Pipe)
                         ' At this end the static-pressure term is subtracted, so K can go negative
                         ' before the clamp below.
@@ -360,7 +360,7 @@ Partial Module SOLVMOD2
                                             GetKFactorForStaticPressureDownstream(Pipe)
                             End If
                         End If
-                    Case JunctionTypeEnum.jSpray
+                    Case JunctionTypeEnum.SPRAY
                         UpdateSprayJcts_Arrow()
                         tmpKFactor = KLJ_DownJctFlowPositive(Pipe)
                         If JctObj(jct).NumOpenLegsAtJct = 1 _
@@ -377,12 +377,12 @@ Partial Module SOLVMOD2
                             End If
                         End If
 
-                    Case JunctionTypeEnum.jFlowKnown
+                    Case JunctionTypeEnum.FLOW_KNOWN
                         ' A known-flow junction adds loss only when Position is 1.
                         If JctObj(jct).JFlowKnown.Position = 1 Then
                             tmpKFactor = JctConstant(jct, 0)
                         End If
-                    Case JunctionTypeEnum.jReliefValve
+                    Case JunctionTypeEnum.RELIEF_VALVE
                         With JctObj(jct).JReliefValve
                             ' In this branch ValveType 2 has a loss and ValveType 1 has none.
                             ' ValveType 3 has a loss only when it has no junction equation and is
@@ -421,7 +421,7 @@ Partial Module SOLVMOD2
 
                             End Select
                         End With
-                    Case JunctionTypeEnum.jOrifice
+                    Case JunctionTypeEnum.ORIFICE
                         With JctObj(jct).JOrifice
                             ' Orifices and valves add loss on this side only when ExitType is -1.
                             If .ExitType = -1 Then
@@ -436,7 +436,7 @@ Partial Module SOLVMOD2
                     Case JunctionTypeEnum.jAdiabaticJoin
                         tmpKFactor = FindTeeLoss(jct, Pipe, TimeStep, False)
 
-                    Case JunctionTypeEnum.jValve
+                    Case JunctionTypeEnum.VALVE
                         With JctObj(jct).JValve
                             If .ExitType = -1 Then
                                 If .LossType = 0 Or .LossType = 7 Then
@@ -455,9 +455,9 @@ Partial Module SOLVMOD2
             ' positive flow away from end 1, plus three-way valves.
             If PipeObj(Pipe).JctIndexAtPipeEnd(1) = jct Then
                 Select Case JctObj(jct).JctType
-                    Case JunctionTypeEnum.jNotRquired
+                    Case JunctionTypeEnum.BRANCH
                         tmpKFactor = KLJ_UpJctFlowNegative(Pipe)
-                    Case JunctionTypeEnum.jTee, JunctionTypeEnum.jWye
+                    Case JunctionTypeEnum.TEE_AND_WYE, JunctionTypeEnum.TEE_AND_WYE
                         tmpKFactor = KLJ_UpJctFlowNegative(Pipe)
                         If PipeStaticPressureBoundaryAvailable Then
                             If PipeObj(Pipe).StaticBoundaryAngleDownstream > 0.0# Then
@@ -465,7 +465,7 @@ Partial Module SOLVMOD2
                                             GetKFactorForStaticPressureDownstream(Pipe)
                             End If
                         End If
-                    Case JunctionTypeEnum.jSpray
+                    Case JunctionTypeEnum.SPRAY
                         UpdateSprayJcts_Arrow()
                         tmpKFactor = KLJ_UpJctFlowNegative(Pipe)
                         If JctObj(jct).NumOpenLegsAtJct = 1 _
@@ -482,11 +482,11 @@ Partial Module SOLVMOD2
                             End If
                         End If
 
-                    Case JunctionTypeEnum.jFlowKnown
+                    Case JunctionTypeEnum.FLOW_KNOWN
                         If JctObj(jct).JFlowKnown.Position = 1 Then
                             tmpKFactor = JctConstant(jct, 0)
                         End If
-                    Case JunctionTypeEnum.jReliefValve
+                    Case JunctionTypeEnum.RELIEF_VALVE
                         With JctObj(jct).JReliefValve
                             Select Case .ValveType
                                 Case 2
@@ -525,7 +525,7 @@ Partial Module SOLVMOD2
                     Case JunctionTypeEnum.jAdiabaticJoin
                         tmpKFactor = FindTeeLoss(jct, Pipe, TimeStep, False)
 
-                    Case JunctionTypeEnum.jDoubleThreeWayValve
+                    Case JunctionTypeEnum.THREE_WAY_VALVE
                         If Pipe = JctObj(jct).PipeIndex(2) Then
                             tmpKFactor = JctObj(jct).JThreeWayValve.K1Solver
                         ElseIf Pipe = JctObj(jct).PipeIndex(3) Then
@@ -537,10 +537,10 @@ Partial Module SOLVMOD2
                 ' Negative flow with jct away from end 1 mirrors the branch for positive flow at
                 ' end 1, including the added upstream static-pressure or momentum-mixing term.
                 Select Case JctObj(jct).JctType
-                    Case JunctionTypeEnum.jNotRquired
+                    Case JunctionTypeEnum.BRANCH
                         tmpKFactor = KLJ_DownJctFlowNegative(Pipe)
 
-                    Case JunctionTypeEnum.jTee, JunctionTypeEnum.jWye
+                    Case JunctionTypeEnum.TEE_AND_WYE, JunctionTypeEnum.TEE_AND_WYE
 
                         tmpKFactor = KLJ_DownJctFlowNegative(Pipe)
                         If PipeStaticPressureBoundaryAvailable Then
@@ -555,7 +555,7 @@ Partial Module SOLVMOD2
                             End If
                         End If
 
-                    Case JunctionTypeEnum.jSpray
+                    Case JunctionTypeEnum.SPRAY
                         UpdateSprayJcts_Arrow()
                         tmpKFactor = KLJ_DownJctFlowNegative(Pipe)
                         If JctObj(jct).NumOpenLegsAtJct = 1 _
@@ -572,7 +572,7 @@ Partial Module SOLVMOD2
                             End If
                         End If
 
-                    Case JunctionTypeEnum.jControlValve
+                    Case JunctionTypeEnum.CONTROL_VALVE
                         With JctObj(jct).JControlValve
                             ' Unlike the positive-flow branch, ValveType 3 here is always zero,
                             ' whatever the special conditions.
@@ -590,19 +590,19 @@ Partial Module SOLVMOD2
                             End If
 
                         End With
-                    Case JunctionTypeEnum.jGenComp
+                    Case JunctionTypeEnum.GENCOMP
                         With JctObj(jct).JGenComp
                             tmpKFactor = FindKFactor(jct, .LossType, .FlowType, mdot, _
                                         DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
                         End With
 
-                    Case JunctionTypeEnum.jHeatExch
+                    Case JunctionTypeEnum.HEAT_EXCH
                         With JctObj(jct).JHeatExch
                             tmpKFactor = FindKFactor(jct, .LossType, .FlowType, mdot, _
                                         DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
                         End With
 
-                    Case JunctionTypeEnum.jOrifice
+                    Case JunctionTypeEnum.ORIFICE
                         With JctObj(jct).JOrifice
                             If .LossType = 0 Or .LossType = 14 Then
                                 tmpKFactor = FindKFactorOrifice(jct, mdot, DownPipe)
@@ -615,14 +615,14 @@ Partial Module SOLVMOD2
                         End With
                     Case JunctionTypeEnum.jHose
                         tmpKFactor = 0.0#
-                    Case JunctionTypeEnum.jScreen
+                    Case JunctionTypeEnum.SCREEN_LOSS
 
                         With JctObj(jct).JScreen
                             tmpKFactor = FindKFactor(jct, .LossType, .FlowType, mdot, _
                                         DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
                         End With
 
-                    Case JunctionTypeEnum.jReliefValve
+                    Case JunctionTypeEnum.RELIEF_VALVE
                         Dim RV As ReliefValve = JctObj(jct).JReliefValve
                         Select Case RV.ValveType
                             Case 1, 2
@@ -648,13 +648,13 @@ Partial Module SOLVMOD2
                         RV = Nothing
                     Case JunctionTypeEnum.jAdiabaticJoin
                         tmpKFactor = FindTeeLoss(jct, Pipe, TimeStep, False)
-                    Case JunctionTypeEnum.jDoubleThreeWayValve
+                    Case JunctionTypeEnum.THREE_WAY_VALVE
                         If Pipe = JctObj(jct).PipeIndex(2) Then
                             tmpKFactor = JctObj(jct).JThreeWayValve.K1Solver
                         ElseIf Pipe = JctObj(jct).PipeIndex(3) Then
                             tmpKFactor = JctObj(jct).JThreeWayValve.K2Solver
                         End If
-                    Case JunctionTypeEnum.jValve
+                    Case JunctionTypeEnum.VALVE
                         With JctObj(jct).JValve
                             If .LossType = 0 And _
                                  .SpecialLossType Then
@@ -667,7 +667,7 @@ Partial Module SOLVMOD2
                                         DownPipe, JctObj(jct).PipeAreaForLossSqFt, False)
                             End If
                         End With
-                    Case JunctionTypeEnum.jVenturi
+                    Case JunctionTypeEnum.VENTURI
                         With JctObj(jct).JVenturi
                             If .LossType = 0 Then
                                 tmpKFactor = FindKFactorOrifice(jct, mdot, DownPipe)
@@ -677,7 +677,7 @@ Partial Module SOLVMOD2
                             End If
 
                         End With
-                    Case JunctionTypeEnum.jElbow
+                    Case JunctionTypeEnum.ELBOW
                         With JctObj(jct).JElbow
                             If .ElbowType = 0 And .R_D < 1! And .R_D >= 0.5 Then
                                 tmpKFactor = K_Bend_Miller_Smooth(jct, Pipe, mdot)
@@ -697,7 +697,7 @@ Partial Module SOLVMOD2
             ' Negative K is zeroed for every type except adiabatic joins and tees. Tee and wye
             ' share the static-pressure branches that subtract a term, but only a tee may keep a
             ' negative result; a wye is clamped at zero.
-            If tmpKFactor < 0.0# And .JctType <> JunctionTypeEnum.jAdiabaticJoin And .JctType <> JunctionTypeEnum.jTee Then tmpKFactor = 0.0#
+            If tmpKFactor < 0.0# And .JctType <> JunctionTypeEnum.jAdiabaticJoin And .JctType <> JunctionTypeEnum.TEE_AND_WYE Then tmpKFactor = 0.0#
         End With
 Return1:
         ' KFactor is set on every normal exit, including zero flow, but not when the error handler

@@ -755,7 +755,7 @@ Partial Module SOLVMOD2
                     ' Ho_2 afterwards, so it does not feed that lookup, and T2 is then set back to
                     ' T1.
                     CalcProp_Known_T_Po(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
                     'correct for potential energy
                     Ho_2 -= d_El * LocalGravityInGs * 0.00128506746 'convert from N-M/Kg to Btu/lbm
                     T2 = T1
@@ -769,7 +769,7 @@ Partial Module SOLVMOD2
                     ' In the adiabatic case Ho changes only through elevation. Example: d_El = 100
                     ' with LocalGravityInGs = 1 lowers Ho_2 by about 0.1285 Btu/lbm.
                     CalcProp_Known_Ho_Po(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
 
                 Case HT.HeatFlux
 
@@ -791,7 +791,7 @@ Partial Module SOLVMOD2
                     Ho_2 -= d_El * LocalGravityInGs * 0.00128506746 'convert from N-M/Kg to Btu/lbm
 
                     CalcProp_Known_Ho_Po(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
 
                 Case HT.FixedHeatRate
 
@@ -814,7 +814,7 @@ Partial Module SOLVMOD2
                     Ho_2 -= d_El * LocalGravityInGs * 0.00128506746 'convert from N-M/Kg to Btu/lbm
 
                     CalcProp_Known_Ho_Po(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
 
                 Case HT.Convection, HT.Convection_HeatFlux, HT.Convection_HeatTrace, HT.BuriedPipe
 
@@ -834,7 +834,7 @@ Partial Module SOLVMOD2
                     Dim T_Wall(6) As Double
                     Dim T_Wall_Delta As Double
                     CalcWallTemperatureProfile(Pipe, Mdot_pipe, T_Average, P_Average, .AmbientTemperatureDegR, T_Wall, U1_Overall, T_Wall_Delta, H1_internal, H1_external)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
                     'Note: Temperature profile & heat flux model
                     To_2 = T_Wall_Delta + .AmbientTemperatureDegR - (.AmbientTemperatureDegR - To_1 + T_Wall_Delta) * Exp(-U1_Overall * DX * .get_Perimeter(diaChangeEnum.diaSolverReduced) / (3600.0# * Mdot_pipe * CP1))
                     'find heat @ exit, assumes constant temperature profile in pipe section
@@ -854,7 +854,7 @@ Partial Module SOLVMOD2
                     End If
 
                     CalcProp_Known_Ho_Po(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
             End Select
         End With
 
@@ -933,7 +933,7 @@ Partial Module SOLVMOD2
                 'handle potential energy change
                 T2 = T1
                 CalcProp_Known_T_M(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
                 Ho_2 -= d_El * LocalGravityInGs * 0.00128506746 'convert from N-M/Kg to Btu/lbm
 
             Case HT.Adiabatic
@@ -942,7 +942,7 @@ Partial Module SOLVMOD2
                 Ho_2 = Ho_1 - d_El * LocalGravityInGs * 0.00128506746 'convert from N-M/Kg to Btu/lbm
 
                 CalcProp_Known_Ho_M(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
 
             Case HT.HeatFlux
                 'Calcs set up to do adiabatic and variable heat transfer packages
@@ -960,7 +960,7 @@ Partial Module SOLVMOD2
                     Ho_2 = Ho_2 - d_El * LocalGravityInGs * 0.00128506746 'convert from N-M/Kg to Btu/lbm
 
                     CalcProp_Known_Ho_M(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
                 End With
             Case HT.FixedHeatRate
                 'Calcs set up to do adiabatic and variable heat transfer packages
@@ -980,7 +980,7 @@ Partial Module SOLVMOD2
                     Ho_2 = Ho_2 - d_El * LocalGravityInGs * 0.00128506746 'convert from N-M/Kg to Btu/lbm
 
                     CalcProp_Known_Ho_M(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
                 End With
             Case HT.Convection, HT.Convection_HeatFlux, HT.Convection_HeatTrace, HT.BuriedPipe
 
@@ -999,7 +999,7 @@ Partial Module SOLVMOD2
                     Dim T_Wall(6) As Double
                     Dim T_Wall_Delta As Double
                     CalcWallTemperatureProfile(Pipe, Mdot_pipe, T_Average, P_Average, .AmbientTemperatureDegR, T_Wall, U1_Overall, T_Wall_Delta, H1_internal, H1_External)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
 
                     'Note: Temperature profile & heat flux model
                     To_2 = T_Wall_Delta + .AmbientTemperatureDegR - (.AmbientTemperatureDegR - To_1 + T_Wall_Delta) * Exp(-U1_Overall * DX * .get_Perimeter(diaChangeEnum.diaSolverReduced) / (3600.0# * Mdot_pipe * CP1))
@@ -1015,7 +1015,7 @@ Partial Module SOLVMOD2
                     Ho_2 = Ho_2 - d_El * LocalGravityInGs * 0.00128506746 'convert from N-M/Kg to Btu/lbm
 
                     CalcProp_Known_Ho_M(Pipe, Mdot_pipe, Po_2, To_2, Ho_2, P2, T2, M2, Z2, gamma)
-                    If SolverError > SolverErrorEnum.No_Error_detected_or_defined Then Exit Sub
+                    If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
                 End With
         End Select
 

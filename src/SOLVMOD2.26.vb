@@ -385,7 +385,7 @@ Partial Module SOLVMOD2
                     If thePump.PressureType = Pump_Mod.PumpPressureRiseEnum.REFERENCE_PRESSURE_RATIO Then
                         DP = Calculate_ActualDP_From_ReferencePressureRatio(jct, FlowVariable, mdotOnePump, PumpSpeedSingle, InletDensity_ForcedValue, False)
 
-                    ElseIf thePump.PumpCategory = PumpCategoryEnum.PUMPTYPE_COMP_MAP Then
+                    ElseIf thePump.PumpCategory = PumpCategoryEnum.CompressorMap Then
                         DP = Get_ActualDP_From_CompressorMap(jct, mdotOnePump, PumpSpeedSingle * JctObj(jct).JPump.RatedPumpSpeedRPM)
 
                     Else
@@ -424,7 +424,7 @@ Partial Module SOLVMOD2
                 End If
                 If thePump.PressureType = Pump_Mod.PumpPressureRiseEnum.REFERENCE_PRESSURE_RATIO Then
                     DP = Calculate_ActualDP_From_ReferencePressureRatio(jct, FlowVariable, mdotOnePump, PumpSpeedSingle, InletDensity_ForcedValue, False)
-                ElseIf thePump.PumpCategory = PumpCategoryEnum.PUMPTYPE_COMP_MAP Then
+                ElseIf thePump.PumpCategory = PumpCategoryEnum.CompressorMap Then
                     DP = Get_ActualDP_From_CompressorMap(jct, mdotOnePump, PumpSpeedSingle * JctObj(jct).JPump.RatedPumpSpeedRPM)
                 Else
                     For Index = 0 To 4

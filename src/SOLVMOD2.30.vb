@@ -57,7 +57,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
         With JctObj(jct)
             ' In the KFACTOR branches the loss value times its multiplier is used as R1 unchanged.
             ' In the Cv branches it is passed through Kv_To_Cv first.
-            If .JctType = ComponentData.JunctionTypeEnum.VALVE Then
+            If .JctType = JunctionTypeEnum.VALVE Then
                 If JctObj(jct).JValve.LossType = ComponentData.JunctionLossesType.KFACTOR Then
 
                     CvVariable = True
@@ -79,7 +79,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
                     If FP <> 1.0 Then Xt = .JValve.XtpSolver 'IF FP is <> 1, use Xtp instead of Xt
                 End If
 
-            ElseIf JctObj(jct).JctType = ComponentData.JunctionTypeEnum.CHECKVALVE Then
+            ElseIf JctObj(jct).JctType = JunctionTypeEnum.CHECK_VALVE Then
                 If JctObj(jct).JCheckValve.LossType = ComponentData.JunctionLossesType.KFACTOR Then
 
                     CvVariable = True
@@ -99,7 +99,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
                     If FP <> 1.0 Then Xt = .JCheckValve.XtpSolver 'IF FP is <> 1, use Xtp instead of Xt
                 End If
 
-            ElseIf JctObj(jct).JctType = ComponentData.JunctionTypeEnum.CONTROLVALVE Then
+            ElseIf JctObj(jct).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                 'make sure that everything is converged properly and that the valve is wide open
                 If JctObj(jct).JControlValve.LossType = ComponentData.JunctionLossesType.KFACTOR And (JctObj(jct).ModelStatus = ComponentData.JunctionStatusEnum.STAT_FULL_OPEN_1 Or JctObj(jct).ModelStatus = ComponentData.JunctionStatusEnum.STAT_FULL_OPEN_2) Then
 
@@ -120,7 +120,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
                     If FP <> 1.0 Then Xt = .JControlValve.XtpSolver 'IF FP is <> 1, use Xtp instead of Xt
                 End If
 
-            ElseIf JctObj(jct).JctType = ComponentData.JunctionTypeEnum.RELIEFVALVE Then
+            ElseIf JctObj(jct).JctType = JunctionTypeEnum.RELIEF_VALVE Then
                 If JctObj(jct).JReliefValve.LossType = ComponentData.JunctionLossesType.KFACTOR Then
 
                     CvVariable = True
@@ -348,7 +348,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
             End If
 
 
-            If .JctType = ComponentData.JunctionTypeEnum.VALVE Then
+            If .JctType = JunctionTypeEnum.VALVE Then
                 Xt = .JValve.XT(GlobalDeclarations.diaChangeEnum.diaSolver)
                 FP = .JValve.FP
                 FD = .JValve.FD
@@ -364,7 +364,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
                 ElseIf n1 > 0 Then
                     IDFinal = PipeObj(n1).IDFeet(GlobalDeclarations.diaChangeEnum.diaSolverReduced) / 0.08333333
                 End If
-            ElseIf .JctType = ComponentData.JunctionTypeEnum.CHECKVALVE Then
+            ElseIf .JctType = JunctionTypeEnum.CHECK_VALVE Then
                 Xt = .JCheckValve.XtSolver
                 FP = .JCheckValve.FP
                 FD = .JCheckValve.FD
@@ -377,7 +377,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
                 ElseIf n1 > 0 Then
                     IDFinal = PipeObj(n1).IDFeet(GlobalDeclarations.diaChangeEnum.diaSolverReduced) / 0.08333333
                 End If
-            ElseIf .JctType = ComponentData.JunctionTypeEnum.RELIEFVALVE Then
+            ElseIf .JctType = JunctionTypeEnum.RELIEF_VALVE Then
                 Xt = .JReliefValve.XtSolver
                 FP = .JReliefValve.FP
                 FD = .JReliefValve.FD
@@ -390,7 +390,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
                 ElseIf n1 > 0 Then
                     IDFinal = PipeObj(n1).IDFeet(GlobalDeclarations.diaChangeEnum.diaSolverReduced) / 0.08333333
                 End If
-            ElseIf .JctType = ComponentData.JunctionTypeEnum.CONTROLVALVE Then
+            ElseIf .JctType = JunctionTypeEnum.CONTROL_VALVE Then
                 Xt = .JControlValve.FullOpenXt
                 FP = .JControlValve.FP
                 If FP <> 1 Then Xt = .JControlValve.XtpSolver 'IF FP is <> 1, use Xtp instead of Xt

@@ -223,7 +223,7 @@ Partial Class SizingConfigPanel_Form
     Friend Sub RefreshSizingIconsStatus(ByVal undefinedItemsIn As List(Of String)(), ByVal IsDefinedIn As Boolean())
         'refresh the status icons on each button
 
-        Dim surface As Graphics
+        Dim surface As System.Drawing.Graphics
         Dim drawimage As Bitmap
 
 
@@ -239,7 +239,7 @@ Partial Class SizingConfigPanel_Form
             ' Each pass draws on a clone of the plain icon, so the lock and status markers from an
             ' earlier refresh never pile up on the base image.
             drawimage = SizingIcons(index).Clone
-            surface = Graphics.FromImage(drawimage)
+            surface = System.Drawing.Graphics.FromImage(drawimage)
             ' The lock marker goes at the top right (25,0) and the defined or undefined marker at
             ' the bottom left (0,25), so both can show on the same button.
             If OptimizationData.PanelLockStatus(index) Then surface.DrawImage(LockImage, New Point(25, 0))
@@ -364,7 +364,7 @@ Partial Class SizingConfigPanel_Form
 
         'draws a new icon with the appropriate panel icon plus the defined/undefined icon
         Dim drawimage As New Bitmap(36, 16)
-        Dim surface As Graphics = Graphics.FromImage(drawimage)
+        Dim surface As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(drawimage)
         If status Then
             surface.DrawImage(My.Resources.Sizing_16x16_Defined, New Point(0, 0))
         Else
@@ -434,6 +434,66 @@ Partial Class SizingConfigPanel_Form
         NVB_Status.EndUpdate()
         ContractingOrExpandingAll = False
 
+    End Sub
+
+    ''' <summary>
+    ''' The arrows shown on a narrow panel step to the previous or next available sizing step.
+    ''' </summary>
+    Private Sub BTN_ButtonPanelLeft_Click(sender As Object, e As EventArgs) Handles BTN_ButtonPanelLeft.Click
+        CheckNext(True)
+    End Sub
+
+    Private Sub BTN_ButtonPanelRight_Click(sender As Object, e As EventArgs) Handles BTN_ButtonPanelRight.Click
+        CheckNext(False)
+    End Sub
+
+    ''' <summary>
+    ''' With the arrows hidden the whole strip of steps fits, so it is scrolled back to its start.
+    ''' </summary>
+    Private Sub BTN_ButtonPanelLeft_VisibleChanged(sender As Object, e As EventArgs) Handles BTN_ButtonPanelLeft.VisibleChanged
+        If Not BTN_ButtonPanelLeft.Visible Then SCL_SizingButtons.AutoScrollPosition = New Point(0, 0)
+    End Sub
+
+    ''' <summary>
+    ''' The sizing level is chosen on the objective step, which this opens.
+    ''' </summary>
+    Private Sub BTN_SizingLevel_Click(sender As Object, e As EventArgs) Handles BTN_SizingLevel.Click
+        PNL_SizingButtonPanel.Buttons.Item(sizingpanelButtonsEnum.sizingpanelObjective).Properties.Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' The lock handlers are also called from the MDI Tools menu with no sender or arguments.
+    ''' </summary>
+    Friend Sub BTN_Lock_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_Lock.ItemClick
+        SetLockStatus(CurrentButton, BTN_Lock.Down)
+    End Sub
+
+    Friend Sub BTN_LockAll_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_LockAll.ItemClick
+        LockAllSizingControls()
+    End Sub
+
+    Friend Sub BTN_UnlockAll_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_UnlockAll.ItemClick
+        For Panel As Integer = 0 To UBound(OptimizationData.PanelLockStatus)
+            SetLockStatus(Panel, False)
+        Next
+        BTN_Lock.Down = False
+    End Sub
+
+    Private Sub BTN_ShowPanel_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_ShowPanel.ItemClick
+        If PNL_UndefinedItems.Visible Then
+            PIC_Close_Click(sender, e)
+        Else
+            RefreshSizingStatusPanel(True)
+            BTN_ShowPanel.Links(0).Caption = "Hide Status Panel"
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Undoes the last sizing change; the dropdown lists earlier ones.
+    ''' </summary>
+    Private Sub BTN_Undo_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_Undo.ItemClick
+        UndoRedoManager.UndoActionSet(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing, 1)
+        CheckForEnableUndo()
     End Sub
 
 

@@ -598,4 +598,264 @@ RETRY:
         ShowCSGButtonMenu(BTN_MoveSelected)
     End Sub
 
+    ''' <summary>
+    ''' The rename and delete buttons open the group list the way BTN_MoveSelected does; the list
+    ''' handler then acts on the group picked.
+    ''' </summary>
+    Private Sub BTN_RenameGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_RenameGroup.Click, BTN_RenameGroup.ArrowButtonClick
+        GroupNameListUse = groupNameListUseType.Rename
+        UpdateGroupNameMenuList()
+        ignoreNextGridClick = True
+        ShowCSGButtonMenu(BTN_RenameGroup)
+    End Sub
+
+    Private Sub BTN_DeleteGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_DeleteGroup.Click, BTN_DeleteGroup.ArrowButtonClick
+        GroupNameListUse = groupNameListUseType.Delete
+        UpdateGroupNameMenuList()
+        ignoreNextGridClick = True
+        ShowCSGButtonMenu(BTN_DeleteGroup)
+    End Sub
+
+    Private Sub mDeleteGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mDeleteGroup.Click
+        If Not groupEditMenuIsSingleCSG Then Exit Sub
+
+        GroupNameListUse = groupNameListUseType.Delete
+        ' As for rename, the single-group menu reads the name from the grid cell and not from e.
+        mGroupNameList_ItemClicked(Me, Nothing)
+        groupEditMenuIsSingleCSG = False
+        ignoreNextGridClick = False
+    End Sub
+
+    Private Sub mDeleteGroup_DropDownItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mDeleteGroup.DropDownItemClicked
+        DeleteGroup(e.ClickedItem.Text)
+        UpdateDisplayedNumDesignVariables()
+        ShowHidePlaceButtons()
+        ignoreNextGridClick = False
+    End Sub
+
+    ''' <summary>
+    ''' The group named in the header cell the single-group menu was opened on, without the prefix
+    ''' its header carries while it is the sorted group.
+    ''' </summary>
+    Private Function ClickedHeaderGroupName() As String
+        Return GRD_SizeCostAssignments.TextMatrix(MouseRow, MouseCol).Substring(If((SortColumn = MouseCol And sortType = sortTypeEnum.sortTypeSingleGroup), 4, 0))
+    End Function
+
+    ''' <summary>
+    ''' Colors the pipes of one common size group on the workspace, as the link color menu does.
+    ''' </summary>
+    Private Sub ColorGroupOnWorkspace(ByVal GroupName As String)
+        ShowLinkPipesInColor(0, False)
+        ShowLinkPipesInColor(GetCommonSizeGroupIndex(GroupName), True)
+        ignoreNextGridClick = False
+    End Sub
+
+    Private Sub mColorGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mColorGroup.Click
+        If groupEditMenuIsSingleCSG Then ColorGroupOnWorkspace(ClickedHeaderGroupName())
+        groupEditMenuIsSingleCSG = False
+    End Sub
+
+    Private Sub mColorGroup_DropDownItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mColorGroup.DropDownItemClicked
+        ColorGroupOnWorkspace(e.ClickedItem.Text)
+    End Sub
+
+    Private Sub mSelectGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mSelectGroup.Click
+        If groupEditMenuIsSingleCSG Then SelectCSGOnWorkspace(GetCommonSizeGroupIndex(ClickedHeaderGroupName()))
+        groupEditMenuIsSingleCSG = False
+        ignoreNextGridClick = False
+    End Sub
+
+    Private Sub mSelectGroup_DropDownItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mSelectGroup.DropDownItemClicked
+        SelectCSGOnWorkspace(GetCommonSizeGroupIndex(e.ClickedItem.Text))
+        ignoreNextGridClick = False
+    End Sub
+
+    ''' <summary>
+    ''' Sorts the grid by one group, as a left click on that group's header does.
+    ''' </summary>
+    Private Sub OrganizeGridByGroup(ByVal GroupName As String)
+        ignoreNextGridClick = False
+        With GRD_SizeCostAssignments
+            For i As Integer = grdcolStartGroupNames To .Cols - 1
+                If .TextMatrix(2, i).Substring(If(SortColumn = i And sortType = sortTypeEnum.sortTypeSingleGroup, 4, 0)) = GroupName Then
+                    sortType = sortTypeEnum.sortTypeSingleGroup
+                    SortColumn = i
+                    sortedGroup = GroupName
+                    SortAscending = True
+                    SortingIndeterminate = False
+                    FillCostGridObjects(True)
+                    Exit Sub
+                End If
+            Next
+        End With
+    End Sub
+
+    Private Sub mOrganizeGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mOrganizeGroup.Click
+        If groupEditMenuIsSingleCSG Then OrganizeGridByGroup(ClickedHeaderGroupName())
+        groupEditMenuIsSingleCSG = False
+    End Sub
+
+    Private Sub mOrganizeGroup_DropDownItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mOrganizeGroup.DropDownItemClicked
+        OrganizeGridByGroup(e.ClickedItem.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Gives the selected rows, or every row when none is selected, one size and cost option, as
+    ''' a click in that option's column gives it to one row.
+    ''' </summary>
+    Private Sub ApplySizeCostOption(ByVal Level As optlevelEnum)
+        Dim AnySelected As Boolean = Array.IndexOf(GridSelectionArray, True) >= 0
+        With GRD_SizeCostAssignments
+            For RowIndex As Integer = 3 To .Rows - 1
+                If GridSelectionArray(RowIndex) Or Not AnySelected Then SetCostAssignmentOnObject(.RowData(RowIndex), RowIndex, Level)
+            Next
+        End With
+        UndoRedoManager.FinalizeUndoSet(False)
+        FORMSizingPanel.CheckForEnableUndo()
+        GRD_SizeCostAssignments.Refresh()
+        UpdateDisplayedNumDesignVariables()
+    End Sub
+
+    Private Sub BTN_AlwaysInclude_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_AlwaysInclude.Click
+        ApplySizeCostOption(If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPipes, optlevelEnum.optlevelDiscrete, optlevelEnum.optlevelCostInObjective))
+    End Sub
+
+    Private Sub BTN_SizeChanges_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SizeChanges.Click
+        ApplySizeCostOption(optlevelEnum.optlevelCostInObjective)
+    End Sub
+
+    Private Sub BTN_IncludeNoSize_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_IncludeNoSize.Click
+        ApplySizeCostOption(optlevelEnum.optlevelCostReportOnly)
+    End Sub
+
+    Private Sub BTN_NoInclude_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_NoInclude.Click
+        ApplySizeCostOption(optlevelEnum.optlevelNone)
+    End Sub
+
+    Private Sub BTN_SizeAndCostOptions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SizeAndCostOptions.Click
+        mEditSizeCostOptions.Show(BTN_SizeAndCostOptions, 0, BTN_SizeAndCostOptions.Height)
+    End Sub
+
+    ''' <summary>
+    ''' The four items are the four option columns, in the order of the buttons above them.
+    ''' </summary>
+    Private Sub mEditSizeCostOptions_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mEditSizeCostOptions.ItemClicked
+        Select Case True
+            Case e.ClickedItem Is mAutoAlwaysInclude
+                BTN_AlwaysInclude_Click(sender, e)
+            Case e.ClickedItem Is mAutoSizeChanges
+                BTN_SizeChanges_Click(sender, e)
+            Case e.ClickedItem Is mDoNotSizeInclude
+                BTN_IncludeNoSize_Click(sender, e)
+            Case e.ClickedItem Is mDoNotSizeNotInclude
+                BTN_NoInclude_Click(sender, e)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Selects the rows whose pipe or junction is selected on the workspace.
+    ''' </summary>
+    Private Sub BTN_Select_Workspace_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Select_Workspace.Click
+        With GRD_SizeCostAssignments
+            For RowIndex As Integer = 3 To .Rows - 1
+                If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPipes Then
+                    GridSelectionArray(RowIndex) = PipeObj(.RowData(RowIndex)).Selected
+                Else
+                    GridSelectionArray(RowIndex) = JctObj(.RowData(RowIndex)).Selected
+                End If
+                SetGridRowBorders(ActiveSizeCostObjType, RowIndex)
+                SetGridRowColors(ActiveSizeCostObjType, RowIndex)
+            Next RowIndex
+        End With
+        UpdateSelectionCount()
+        SetButtonsSelected()
+    End Sub
+
+    ''' <summary>
+    ''' Selects the rows whose pipe or junction is checked in the special selection window.
+    ''' </summary>
+    Private Sub BTN_Select_Special_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Select_Special.Click
+        Dim Picked As New List(Of Integer)
+        Dim fs As New SelectSpecial_Form(False)
+        Dim PickList As RENVEVIACheckedListBox = If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPipes, fs.LST_ShowPipes, fs.LST_ShowJcts)
+
+        If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPipes Then fs.AllowOnlyObjType = RENVEVIAObjectType.PipeObj
+        fs.ShowDialog()
+        If FormWasCancelled(fs) Then Exit Sub
+        For j As Integer = 0 To PickList.RENVEVIAList.Count - 1
+            If PickList.GetItemChecked(j) Then Picked.Add(PickList.RENVEVIAList(j).Value)
+        Next j
+
+        With GRD_SizeCostAssignments
+            For RowIndex As Integer = 3 To .Rows - 1
+                If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPipes Then
+                    GridSelectionArray(RowIndex) = Picked.Contains(PipeObj(.RowData(RowIndex)).Number)
+                Else
+                    GridSelectionArray(RowIndex) = Picked.Contains(JctObj(.RowData(RowIndex)).Number)
+                End If
+                SetGridRowBorders(ActiveSizeCostObjType, RowIndex)
+                SetGridRowColors(ActiveSizeCostObjType, RowIndex)
+            Next RowIndex
+        End With
+        UpdateSelectionCount()
+        SetButtonsSelected()
+    End Sub
+
+    ''' <summary>
+    ''' This panel's lock is entry 1 of the sizing panel locks, the one the grid click tests.
+    ''' </summary>
+    Private Sub CHK_Lock_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CHK_Lock.CheckedChanged
+        FORMSizingPanel.SetLockStatus(1, CHK_Lock.Checked)
+        If CHK_Lock.Checked Then
+            CHK_Lock.Image = My.Resources.Sizing_16x16_Locked
+            CHK_Lock.BackColor = System.Windows.Forms.ControlPaint.Light(SystemColors.Info)
+        Else
+            CHK_Lock.Image = My.Resources.Sizing_16x16_Unlocked
+            CHK_Lock.BackColor = SystemColors.ControlLight
+        End If
+        SetOptControlStatus()
+    End Sub
+
+    ''' <summary>
+    ''' The group editor moves the selected rows to the group picked; Escape closes it unchanged.
+    ''' </summary>
+    Private Sub CMB_CostGroupEditor_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMB_CostGroupEditor.SelectionChangeCommitted
+        CMB_CostGroupEditor.Visible = False
+        MoveSelectedObjToNewGroup(CMB_CostGroupEditor.Text)
+        GRD_SizeCostAssignments.Refresh()
+        ShowHidePlaceButtons()
+    End Sub
+
+    Private Sub CMB_CostGroupEditor_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CMB_CostGroupEditor.KeyDown
+        If e.KeyCode = Keys.Escape Then CMB_CostGroupEditor.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' As in BeforeEdit, no cell is edited in place.
+    ''' </summary>
+    Private Sub GRD_SizeCostAssignments_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SizeCostAssignments.SetupEditor
+        e.Cancel = True
+    End Sub
+
+    Private Sub FRM_ButtonHolder_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles FRM_ButtonHolder.Paint
+        ' A dark edge sets the group buttons off from the grid behind them.
+        e.Graphics.DrawRectangle(SystemPens.ControlDark, 0, 0, FRM_ButtonHolder.Width - 1, FRM_ButtonHolder.Height - 1)
+    End Sub
+
+    ''' <summary>
+    ''' The sort marker reverses the current sort, as a second click on its header does.
+    ''' </summary>
+    Private Sub PIC_SortIcon_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PIC_SortIcon.Click
+        SortAscending = Not SortAscending
+        FillCostGridObjects(True)
+    End Sub
+
+    ''' <summary>
+    ''' The lock shown near the mouse on a locked panel goes away at the first tick.
+    ''' </summary>
+    Private Sub TIM_ShowLock_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TIM_ShowLock.Tick
+        TIM_ShowLock.Stop()
+        PIC_LockMouseIcon.Visible = False
+    End Sub
+
 End Class

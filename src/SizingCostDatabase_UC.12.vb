@@ -434,6 +434,102 @@ Partial Friend Class SizingCostDatabase_UC
 
     End Sub
 
+    ''' <summary>
+    ''' Only the multiplier and duration cells of object rows are typed in; a locked panel edits
+    ''' nothing.
+    ''' </summary>
+    Private Sub GRD_DBModify_BeforeEdit(sender As Object, e As RowColEventArgs) Handles GRD_DBModify.BeforeEdit
+        If OptimizationData.PanelLockStatus(OptimizationPanelsEnum.costDB) = True Or e.Row < 3 Or e.Col < 1 Then
+            e.Cancel = True
+        ElseIf GRD_DBModify.RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup And selectedTab = dbObjectTypeEnum.dbPipes Then
+            e.Cancel = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The unit buttons sit on the header cells, so they follow the columns.
+    ''' </summary>
+    Private Sub GRD_DBModify_AfterScroll(sender As Object, e As EventArgs) Handles GRD_DBModify.AfterScroll, GRD_DBModify.AfterResizeColumn
+        PlaceUnitButtonsOnModifyGrid()
+    End Sub
+
+    Private Sub GRD_DBAssignments_AfterScroll(sender As Object, e As EventArgs) Handles GRD_DBAssignments.AfterScroll, GRD_DBAssignments.AfterResizeColumn
+        PlaceDBPanelButtons()
+    End Sub
+
+    ''' <summary>
+    ''' The library cells are check boxes and the All and Selected cells a radio pair, set by
+    ''' clicking; the header rows and the number and name columns are not edited.
+    ''' </summary>
+    Private Sub GRD_DBAssignments_BeforeEdit(sender As Object, e As RowColEventArgs) Handles GRD_DBAssignments.BeforeEdit
+        If OptimizationData.PanelLockStatus(OptimizationPanelsEnum.costDB) = True Or e.Row < 2 Or e.Col < GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colAllCDBs) Then e.Cancel = True
+    End Sub
+
+    Private Sub GRD_DBAssignments_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles GRD_DBAssignments.MouseDown
+        If OptimizationData.PanelLockStatus(OptimizationPanelsEnum.costDB) = True Then
+            MouseX_Assign = e.X + 7
+            MouseY_Assign = e.Y - 7
+
+            ShowLockNearMouse(gridTypeEnum.Assign)
+        End If
+    End Sub
+
+    Private Sub GRD_DBAssignments_MouseEnter(sender As Object, e As System.EventArgs) Handles GRD_DBAssignments.MouseEnter
+        ' Focusing the grid while a cell editor is open would take focus away from the editor.
+        If Me.GRD_DBAssignments.Editor Is Nothing Then
+            If Me.GRD_DBAssignments.Focused = False Then
+                Me.GRD_DBAssignments.Focus()
+            End If
+        End If
+        Me.TT_DisableInfo.Active = False
+    End Sub
+
+    Private Sub GRD_DBAssignments_MouseEnterCell(sender As Object, e As RowColEventArgs) Handles GRD_DBAssignments.MouseEnterCell
+        mouseCol = e.Col
+        mouseRow = e.Row
+    End Sub
+
+    ''' <summary>
+    ''' On the pipes tab a click on a library header opens the menu that sets it on all pipes. On an
+    ''' object row the All and Selected cells are a radio pair and each library cell a check box;
+    ''' the change goes to the object, or to every pipe of a size range row.
+    ''' </summary>
+    Private Sub GRD_DBAssignments_Click(sender As Object, e As EventArgs) Handles GRD_DBAssignments.Click
+        If OptimizationData.PanelLockStatus(OptimizationPanelsEnum.costDB) = True Then Exit Sub
+        Dim AllCol As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colAllCDBs)
+        Dim SelectedCol As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs)
+        Dim IsRangeSet As Boolean = False
+        Dim DBIndex As Integer
+
+        With GRD_DBAssignments
+            If mouseRow < 1 Or mouseRow > .Rows - 1 Or mouseCol < AllCol Or mouseCol > SelectedCol + CostDBs.Count Then Exit Sub
+            If mouseRow = 1 Then
+                If selectedTab = dbObjectTypeEnum.dbPipes And mouseCol <> SelectedCol Then SetupMenu(mouseCol)
+                Exit Sub
+            End If
+            If selectedTab = dbObjectTypeEnum.dbPipes Then
+                If .RowData(mouseRow) <> dbGRDAssignPipeRowTypeEnum.rowRangeSet And .RowData(mouseRow) <> dbGRDAssignPipeRowTypeEnum.rowPipe Then Exit Sub
+                IsRangeSet = (.RowData(mouseRow) = dbGRDAssignPipeRowTypeEnum.rowRangeSet)
+            End If
+
+            SetGridRadioButtonState(GRD_DBAssignments, If(mouseCol = AllCol, Classic.CellCheckedSettings.Checked, Classic.CellCheckedSettings.Unchecked), mouseRow, AllCol)
+            SetGridRadioButtonState(GRD_DBAssignments, If(mouseCol = AllCol, Classic.CellCheckedSettings.Unchecked, Classic.CellCheckedSettings.Checked), mouseRow, SelectedCol)
+            If mouseCol = AllCol Then
+                UpdateObjectField(dbChangeType.dbAssignCBDAll, mouseRow, mouseCol, "", IsRangeSet)
+            ElseIf mouseCol = SelectedCol Then
+                UpdateObjectField(dbChangeType.dbAssignCBDSelected, mouseRow, mouseCol, "", IsRangeSet)
+            Else
+                DBIndex = mouseCol - SelectedCol - 1
+                If .GetCellCheck(mouseRow, mouseCol) = CheckEnum.Checked Then
+                    UpdateObjectField(dbChangeType.dbAssignCBDCheckSingle, mouseRow, mouseCol, "", IsRangeSet, CostDBs(DBIndex), DBIndex)
+                Else
+                    UpdateObjectField(dbChangeType.dbAssignCDBUncheckSingle, mouseRow, mouseCol, "", IsRangeSet, CostDBs(DBIndex), DBIndex)
+                End If
+            End If
+            CheckForInvalidCDBSelectionByRow(mouseRow)
+        End With
+    End Sub
+
 #End Region
 
 #Region " PNL_ModifyDB Event Handlers "

@@ -327,7 +327,7 @@ Partial Friend Class SizingCostDatabase_UC
                         If JctObj(pumpArray(i)).SpecificJunctionType.optimizeflag = optlevelEnum.optlevelDependentDesignCase Then
                             Continue For
                         End If
-                        If JctObj(pumpArray(i)).JctOptimizationLevel <> optlevelEnum.optnone Then
+                        If JctObj(pumpArray(i)).JctOptimizationLevel <> optlevelEnum.optlevelNone Then
                             .AddItem("")
                             .InitCellDataStructForRow(.Rows - 1)
                             .TextMatrix(.Rows - 1, 0) = JctObj(pumpArray(i)).NumberAndName(True, 1, True)
@@ -353,7 +353,7 @@ Partial Friend Class SizingCostDatabase_UC
                         If JctObj(cvArray(i)).SpecificJunctionType.optimizeflag = optlevelEnum.optlevelDependentDesignCase Then
                             Continue For
                         End If
-                        If JctObj(cvArray(i)).JctOptimizationLevel <> optlevelEnum.optnone Then
+                        If JctObj(cvArray(i)).JctOptimizationLevel <> optlevelEnum.optlevelNone Then
                             .AddItem("")
                             .InitCellDataStructForRow(.Rows - 1)
                             .TextMatrix(.Rows - 1, 0) = JctObj(cvArray(i)).NumberAndName(True, 1, True)
@@ -383,7 +383,7 @@ Partial Friend Class SizingCostDatabase_UC
                                 Continue For
                         End Select
 
-                        If JctObj(jctArray(i)).JctOptimizationLevel <> optlevelEnum.optnone Then
+                        If JctObj(jctArray(i)).JctOptimizationLevel <> optlevelEnum.optlevelNone Then
                             .AddItem("")
                             .InitCellDataStructForRow(.Rows - 1)
                             .TextMatrix(.Rows - 1, 0) = JctObj(jctArray(i)).NumberAndName(True, 1, True)

@@ -128,7 +128,7 @@ Friend Class SizingMethod_UC
         Select Case OptimizationData.OptimizeLevel
             ' Constrained and unconstrained continuous levels leave the radio buttons unchanged.
             Case optLevelEnum.optLevelContinuousConstrained, optLevelEnum.optLevelContinuousUnconstrained
-            Case optLevelEnum.optLevelContinuous
+            Case optLevelEnum.optlevelContinous
                 ' Setting Checked raises OPT_Continuous_CheckedChanged, which rebuilds the method
                 ' list again. LoadFlag suppresses the save flag during load.
                 OPT_Continuous.Checked = True
@@ -236,7 +236,7 @@ Friend Class SizingMethod_UC
 
     Private Sub OPT_Continuous_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_Continuous.CheckedChanged
         If OPT_Continuous.Checked Then
-            OptimizationData.OptimizeLevel = optLevelEnum.optLevelContinuous
+            OptimizationData.OptimizeLevel = optLevelEnum.optlevelContinous
             OptimizationData.OptLevelIsDiscrete = False
             LoadOptMethods()
             ' Continuous sizing never offers GA. Calling the selection handler directly then

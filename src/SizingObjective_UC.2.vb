@@ -616,4 +616,231 @@ End Sub
         Call ShowMessage(MsgText, MessageBoxButtons.OK, MessageBoxIcon.Information, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
     End Sub
 
+    ''' <summary>
+    ''' Fills the unit and profile lists and shows the stored objective and cost settings. LoadFlag
+    ''' keeps the handlers this raises from writing back.
+    ''' </summary>
+    Private Sub SizingObjectiveUC_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        LoadFlag = True
+        Load_Time_Long_Units(CMB_SystemLifeUnits)
+        Load_Time_Long_Units(CMB_RatePerPeriod)
+        Load_Monetary_Units(CMB_EnergyMonetaryUnit)
+        Load_Energy_Units(CMB_EnergyCostPerUnits)
+        Load_Monetary_Units(CMB_MaxInitialCostUnits)
+        CMB_MinOrMax.BindStart()
+        CMB_MinOrMax.RENVEVIAListAdd("Minimize", 0)
+        CMB_MinOrMax.RENVEVIAListAdd("Maximize", 1)
+        CMB_MinOrMax.BindEnd()
+        ' The order matches the profile indexes GridSelectionChanged and the list handler use.
+        LSB_CostProfiles.Items.AddRange({"Initial Cost", "Initial Cost, Report Energy Cost", "Life Cycle Cost", "Custom"})
+
+        With CostSettings
+            If UnitsExist(.SystemLifeUnits) Then
+                TXT_Life.Text = ToSTR(.SystemLife)
+                Change_ComboBox_ListIndex(CMB_SystemLifeUnits, .SystemLifeUnits, False, False, False)
+            End If
+            TXT_InterestRate.Text = ToSTR(.InterestRate)
+            TXT_InflationRate.Text = ToSTR(.InflationRate)
+            Change_ComboBox_ListIndex(CMB_RatePerPeriod, .RatePerPeriod, False, False, False)
+            ' A limit of zero or less is stored for no limit and shows as blank.
+            If .MaxInitialCost > 0 Then TXT_MaxInitialCost.Text = ToSTR(.MaxInitialCost)
+            Change_ComboBox_ListIndex(CMB_MaxInitialCostUnits, .MaxInitialCostUnits, False, False, False)
+            FRM_InitialCostLimit.AFTChecked = (.MaxInitialCost > 0)
+            OPT_EnergyCostSource_CostDatabases.Checked = (.EnergyCostSource = 0)
+            OPT_EnergyCostSource_ThisInformation.Checked = (.EnergyCostSource = 1)
+            If .EnergyCostValue > 0 Then TXT_EnergyCost.Text = ToSTR(.EnergyCostValue)
+            Change_ComboBox_ListIndex(CMB_EnergyMonetaryUnit, .EnergyCostUnits, False, False, False)
+            Change_ComboBox_ListIndex(CMB_EnergyCostPerUnits, .EnergyCostPerUnits, False, False, False)
+            CHK_AlwaysWarn.Checked = (.WarnForNoPipeSubCosts <> 0)
+        End With
+
+        With OptimizationData
+            CMB_MinOrMax.SelectedIndex = .MinMaxFlag
+            CHK_LockAll.Checked = .LockAfterRun
+            If .ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary Or .NumObjectiveCostTypes = 0 Then
+                OPT_Obj_Monetary.Checked = True
+            Else
+                OPT_Obj_FlowVolume.Checked = (.ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypeFlowVolume)
+                OPT_Obj_SurfaceArea.Checked = (.ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypeInnerSurface)
+                OPT_Obj_PipeWeight.Checked = (.ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypePipeWeight)
+                OPT_Obj_PipeAndFluidWeight.Checked = (.ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypePipeFluidWeight)
+            End If
+            Select Case .OptimizeLevel
+                Case OptimizeLevelEnum.OLCostOnly
+                    OPT_NoSizing.Checked = True
+                Case OptimizeLevelEnum.OLReportOnly
+                    OPT_CostReport.Checked = True
+                Case Else
+                    OPT_Size.Checked = True
+            End Select
+        End With
+        FRM_CostSettings.Visible = OPT_Obj_Monetary.Checked And Not OPT_NoSizing.Checked
+        FRM_Objective.Visible = Not OPT_NoSizing.Checked
+        SetSizingLevelButtonColors()
+        LockStatusChanged()
+        LoadFlag = False
+    End Sub
+
+    ''' <summary>
+    ''' F2 toggles the highlighting of the required inputs, as on the other input windows.
+    ''' </summary>
+    Private Sub SizingObjectiveUC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode <> Keys.F2 Then Exit Sub
+        FORMMDI.MNU_OptionsHighlight(True)
+        Dim LifeColor As System.Drawing.Color = CMB_MinOrMax.BackColor
+        If ComponentData.ParameterData.Highlight Then LifeColor = GetHighlightColor()
+        If TXT_Life.Enabled Then TXT_Life.BackColor = If(FRM_SystemLife.Enabled, LifeColor, CMB_MinOrMax.BackColor)
+        TXT_EnergyCost.BackColor = If(TXT_EnergyCost.Enabled And FRM_EnergyCost.Enabled, LifeColor, CMB_MinOrMax.BackColor)
+    End Sub
+
+    ''' <summary>
+    ''' Each call goes through the F2 branch of the key handler.
+    ''' </summary>
+    Private Sub ToggleHighlightTwice()
+        SizingObjectiveUC_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(Keys.F2))
+        SizingObjectiveUC_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(Keys.F2))
+    End Sub
+
+    ''' <summary>
+    ''' Also called with no arguments by GridSelectionChanged to reapply the checked source, so it
+    ''' does not read Checked.
+    ''' </summary>
+    Private Sub OPT_EnergyCostSource_CostDatabases_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_EnergyCostSource_CostDatabases.CheckedChanged
+        LBL_EnergyExplanation.Text = "Set costs in 'Energy Cost Libraries' and enable them using the Library Manager."
+        LBL_EnergyCost.Enabled = False
+        TXT_EnergyCost.Enabled = False
+        CMB_EnergyMonetaryUnit.Enabled = False
+        LBL_EnergyPer.Enabled = False
+        CMB_EnergyCostPerUnits.Enabled = False
+        CostSettingChanged(sender, e)
+        ToggleHighlightTwice()
+    End Sub
+
+    Private Sub OPT_EnergyCostSource_ThisInformation_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_EnergyCostSource_ThisInformation.CheckedChanged
+        LBL_EnergyExplanation.Text = "Only this fixed energy cost set here will be used. All Energy Cost settings in the Library Manager will be ignored."
+        LBL_EnergyCost.Enabled = True
+        TXT_EnergyCost.Enabled = True
+        CMB_EnergyMonetaryUnit.Enabled = True
+        LBL_EnergyPer.Enabled = True
+        CMB_EnergyCostPerUnits.Enabled = True
+        CostSettingChanged(sender, e)
+        ToggleHighlightTwice()
+    End Sub
+
+    ''' <summary>
+    ''' The panel applies each change at once: the cost inputs are stored in CostSettings, as the
+    ''' cost control window stores them on OK.
+    ''' </summary>
+    Private Sub CostSettingChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+        TXT_EnergyCost.TextChanged, TXT_InflationRate.TextChanged, TXT_InterestRate.TextChanged, TXT_Life.TextChanged, TXT_MaxInitialCost.TextChanged,
+        CMB_EnergyCostPerUnits.SelectedIndexChanged, CMB_EnergyMonetaryUnit.SelectedIndexChanged, CMB_MaxInitialCostUnits.SelectedIndexChanged, CMB_RatePerPeriod.SelectedIndexChanged, CMB_SystemLifeUnits.SelectedIndexChanged,
+        CHK_AlwaysWarn.CheckedChanged
+        If LoadFlag Then Exit Sub
+        With CostSettings
+            .SystemLife = ConvertToNumber(TXT_Life.Text)
+            .SystemLifeUnits = If(CMB_SystemLifeUnits.SelectedIndex = -1, "None", CMB_SystemLifeUnits.Text)
+            .InterestRate = CSingle(TXT_InterestRate.Text, False, False)
+            .InflationRate = CSingle(TXT_InflationRate.Text, False, False)
+            .RatePerPeriod = CMB_RatePerPeriod.Text
+            .MaxInitialCost = CSingle(TXT_MaxInitialCost.Text, False, False)
+            If .MaxInitialCost <= 0 Then .MaxInitialCost = -1
+            .MaxInitialCostUnits = CMB_MaxInitialCostUnits.Text
+            If OPT_EnergyCostSource_CostDatabases.Checked Then
+                .EnergyCostSource = 0
+            ElseIf OPT_EnergyCostSource_ThisInformation.Checked Then
+                .EnergyCostSource = 1
+            End If
+            .EnergyCostValue = ConvertToNumber(TXT_EnergyCost.Text)
+            .EnergyCostUnits = CMB_EnergyMonetaryUnit.Text
+            .EnergyCostPerUnits = CMB_EnergyCostPerUnits.Text
+            .WarnForNoPipeSubCosts = CHK_AlwaysWarn.Checked
+        End With
+        XferOptCostInfo()
+        FORMSizingPanel.SetModelSaveFlag()
+    End Sub
+
+    ''' <summary>
+    ''' A blank box is allowed; a typed life, limit or energy cost must be above zero.
+    ''' </summary>
+    Private Sub TXT_Cost_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+        TXT_EnergyCost.Leave, TXT_InflationRate.Leave, TXT_InterestRate.Leave, TXT_Life.Leave, TXT_MaxInitialCost.Leave
+        Dim Box As TextBox = CType(sender, TextBox)
+        If String.IsNullOrEmpty(Box.Text) Then Exit Sub
+        Select Case True
+            Case Box Is TXT_Life
+                CheckParameterMagnitude(Box, "System Life", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum)
+            Case Box Is TXT_MaxInitialCost
+                CheckParameterMagnitude(Box, "Max Initial Cost", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum)
+            Case Box Is TXT_EnergyCost
+                CheckParameterMagnitude(Box, "Energy Cost", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum)
+            Case Box Is TXT_InterestRate
+                CheckParameterMagnitude(Box, "Interest Rate", 0, magnitudeValueTypeEnum.magnitudeNoMinimum, 0, magnitudeValueTypeEnum.magnitudeNoMaximum)
+            Case Else
+                CheckParameterMagnitude(Box, "Inflation Rate", 0, magnitudeValueTypeEnum.magnitudeNoMinimum, 0, magnitudeValueTypeEnum.magnitudeNoMaximum)
+        End Select
+    End Sub
+
+    Private Sub CMB_MinOrMax_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMB_MinOrMax.SelectedIndexChanged
+        If LoadFlag Or CMB_MinOrMax.SelectedIndex < 0 Then Exit Sub
+        OptimizationData.MinMaxFlag = CMB_MinOrMax.SelectedIndex
+        FORMSizingPanel.SetModelSaveFlag()
+    End Sub
+
+    Private Sub CHK_LockAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CHK_LockAll.CheckedChanged
+        If LoadFlag Then Exit Sub
+        OptimizationData.LockAfterRun = CHK_LockAll.Checked
+        FORMSizingPanel.SetModelSaveFlag()
+    End Sub
+
+    ''' <summary>
+    ''' A monetary objective takes its cost types from the grid; the others size for one
+    ''' engineering quantity.
+    ''' </summary>
+    Private Sub OPT_Obj_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+        OPT_Obj_Monetary.CheckedChanged, OPT_Obj_FlowVolume.CheckedChanged, OPT_Obj_SurfaceArea.CheckedChanged, OPT_Obj_PipeWeight.CheckedChanged, OPT_Obj_PipeAndFluidWeight.CheckedChanged
+        If LoadFlag Or Not CType(sender, RadioButton).Checked Then Exit Sub
+        With OptimizationData
+            If OPT_Obj_Monetary.Checked Then
+                .ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary
+            Else
+                .ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering
+                .NumObjectiveCostTypes = 1
+                Select Case True
+                    Case OPT_Obj_FlowVolume.Checked
+                        .ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypeFlowVolume
+                    Case OPT_Obj_SurfaceArea.Checked
+                        .ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypeInnerSurface
+                    Case OPT_Obj_PipeWeight.Checked
+                        .ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypePipeWeight
+                    Case Else
+                        .ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypePipeFluidWeight
+                End Select
+            End If
+        End With
+        FRM_CostSettings.Visible = OPT_Obj_Monetary.Checked
+        UpdateObjectiveCostTypes()
+        FORMSizingPanel.SetModelSaveFlag()
+    End Sub
+
+    ''' <summary>
+    ''' The cost grid is a set of radio buttons set by clicking, so its cells are never typed in.
+    ''' </summary>
+    Private Sub GRD_CostTypes_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_CostTypes.BeforeEdit
+        e.Cancel = True
+    End Sub
+
+    Private Sub LSB_CostProfiles_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles LSB_CostProfiles.DrawItem
+        If e.Index < 0 Then Exit Sub
+        e.DrawBackground()
+        ' Owner drawn: the selected item is drawn in white, and items in a disabled list in dim
+        ' gray.
+        If LSB_CostProfiles.SelectedIndex = e.Index Then
+            e.Graphics.DrawString(LSB_CostProfiles.Items(e.Index).ToString, e.Font, Brushes.White, e.Bounds)
+        ElseIf LSB_CostProfiles.Enabled Then
+            e.Graphics.DrawString(LSB_CostProfiles.Items(e.Index).ToString, e.Font, Brushes.Black, e.Bounds)
+        Else
+            e.Graphics.DrawString(LSB_CostProfiles.Items(e.Index).ToString, e.Font, Brushes.DimGray, e.Bounds)
+        End If
+    End Sub
+
 End Class

@@ -114,7 +114,7 @@ Partial Module SolveMod
             ' Despite the label, this case reports inlet volume flow. Dividing the pipe mass flow
             ' by density gives ft3/s, for example 10 lbm/s / 0.5 lbm/ft3 = 20 ft3/s before
             ' Colfactor.
-            Case pumpsumOutputEnum.pumpsumAdiabaticHeadFt 'volumetric flow (ft3/sec)
+            Case pumpsumOutputEnum.pumpsumVolumeFlow 'volumetric flow (ft3/sec)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_CFS(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -144,7 +144,7 @@ Partial Module SolveMod
                         TempArray(p) = Colfactor * dP
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumVolFlowStd
+            Case pumpsumOutputEnum.pumpsumMassFlow
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_from_lbm_s(Units, -1, -1, -1) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -181,7 +181,7 @@ Partial Module SolveMod
                         TempArray(p) = Colfactor * dP
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumDeltaPressure 'DP (psid)
+            Case pumpsumOutputEnum.pumpsumDP 'DP (psid)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_psid(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -239,7 +239,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumDischargeHead 'head (feet)
+            Case pumpsumOutputEnum.pumpsumDH 'head (feet)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_Feet(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -266,7 +266,7 @@ Partial Module SolveMod
                 Next p
             ' These four outputs share the decimal factor. Closed or specially solved pumps get
             ' the marker, and screw pumps get a value only for pump efficiency.
-            Case pumpsumOutputEnum.pumpsumHeadToFlowRatioFt, pumpsumOutputEnum.pumpsumHeadToFlowRatioLossFt, pumpsumOutputEnum.pumpsumCoeffPerfOverall, pumpsumOutputEnum.pumpsumPumpEff 'efficiency (decimal)
+            Case pumpsumOutputEnum.pumpsumOverallEff, pumpsumOutputEnum.pumpsumMotorEff, pumpsumOutputEnum.pumpsumVFDEff, pumpsumOutputEnum.pumpsumPumpEff 'efficiency (decimal)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_decimal(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -276,7 +276,7 @@ Partial Module SolveMod
                         With JctObj(jctIndex)
                             If ((.SpecialConditionSolver = 1) Or (.SpecialConditionSolver = 2) Or (.JctClosedBy <> vbNullString)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf ((.JPump.PumpCategory = PumpCategoryEnum.ScrewPump) And (OutType <> pumpsumOutputEnum.pumpsumPumpEff)) Then
+                            ElseIf ((.JPump.PumpCategory = PumpCategoryEnum.PositiveDisplacement) And (OutType <> pumpsumOutputEnum.pumpsumPumpEff)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
                             Else
                                 TempArray(p) = .JPump.GetPowerEffValueAt(OutType, pipeIndex, ViscDataExist, False, True, True)
@@ -299,7 +299,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumFlowCoeff 'pump speed (decimal)
+            Case pumpsumOutputEnum.pumpsumSpeed 'pump speed (decimal)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_decimal(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -310,7 +310,7 @@ Partial Module SolveMod
                             ' the marker, and specially solved pumps report 0.
                             If ((.SpecialConditionSolver = 1) Or (.SpecialConditionSolver = 2)) Then
                                 TempArray(p) = 0
-                            ElseIf (.JPump.PumpType <> PumpTypeEnum.TurboType) Then
+                            ElseIf (.JPump.PumpType <> PumpTypeEnum.PumpTypeCurve) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
                             Else 'is a turbo pump
                                 TempArray(p) = Colfactor * GetPumpSpeed(jctIndex, False) 'need to get current pump speed
@@ -324,8 +324,8 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumHeadB1000Ft, pumpsumOutputEnum.pumpsumHeadB1000LossFt,
-            pumpsumOutputEnum.pumpsumPowerHPB1000, pumpsumOutputEnum.pumpsumPowerHPB1000LossF 'power (Btu/sec)
+            Case pumpsumOutputEnum.pumpsumOverallPower, pumpsumOutputEnum.pumpsumIdealPower,
+            pumpsumOutputEnum.pumpsumShaftPower, pumpsumOutputEnum.pumpsumMotorPower 'power (Btu/sec)
 
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_Btu_p_s(Units)
                 For p = ItemStart To ItemEnd
@@ -336,10 +336,10 @@ Partial Module SolveMod
                         With JctObj(jctIndex)
                             If ((.SpecialConditionSolver = 1) Or (.SpecialConditionSolver = 2)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf ((.JPump.PumpCategory = PumpCategoryEnum.ScrewPump) And (OutType <> pumpsumOutputEnum.pumpsumOverallPower)) Then
+                            ElseIf ((.JPump.PumpCategory = PumpCategoryEnum.PositiveDisplacement) And (OutType <> pumpsumOutputEnum.pumpsumOverallPower)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
                             Else
-                                If (.JPump.PumpCategory <> PumpCategoryEnum.ScrewPump) Then 'is a turbo pump
+                                If (.JPump.PumpCategory <> PumpCategoryEnum.PositiveDisplacement) Then 'is a turbo pump
                                     TempArray(p) = .JPump.GetPowerEffValueAt(OutType, pipeIndex, ViscDataExist, False, False, False)
                                 End If
                                 If TempArray(p) > GetSpecialOutputFlags(0, True) Then
@@ -349,7 +349,7 @@ Partial Module SolveMod
                         End With
                         ' Negative power is replaced by the marker except for screw pumps, which
                         ' keep whatever value TempArray(p) already holds.
-                        If (TempArray(p) < 0) AndAlso (JctObj(jctIndex).JPump.PumpCategory <> PumpCategoryEnum.ScrewPump) Then _
+                        If (TempArray(p) < 0) AndAlso (JctObj(jctIndex).JPump.PumpCategory <> PumpCategoryEnum.PositiveDisplacement) Then _
                             TempArray(p) = GetSpecialOutputFlags(3, False)
                     Else 'could not find pump in output file, get from grid
                         If (dP > GetSpecialOutputFlags(0, True)) Then
@@ -363,7 +363,7 @@ Partial Module SolveMod
             ' speed 0.9 times a BEP of 100 gpm gives 90 gpm, which is then converted to cfs and
             ' then to display units. For mass-flow curves it is divided by inlet density to get a
             ' volume flow.
-            Case pumpsumOutputEnum.pumpsumFlowB1000 'BEP volumetric flow (ft3/sec)
+            Case pumpsumOutputEnum.pumpsumBEP 'BEP volumetric flow (ft3/sec)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_CFS(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -373,18 +373,18 @@ Partial Module SolveMod
                         With JctObj(jctIndex)
                             If ((.SpecialConditionSolver = 1) Or (.SpecialConditionSolver = 2) Or (.JctClosedBy <> vbNullString)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf (.JPump.PumpType <> PumpTypeEnum.TurboType) Then
+                            ElseIf (.JPump.PumpType <> PumpTypeEnum.PumpTypeCurve) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf (.JPump.PumpCategory = PumpCategoryEnum.ScrewPump) Then
+                            ElseIf (.JPump.PumpCategory = PumpCategoryEnum.PositiveDisplacement) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
                             Else
                                 PumpObj = .JPump
                                 JctStep = GetPumpSpeed(jctIndex, False) 'need to get current speed
                                 If (PumpObj.BEP_Flow > 0) Then
                                     Select Case PumpObj.FlowType '0=volume flowrate, 1=mass flowrate
-                                        Case FlowTypeEnum.VolumeFlow
+                                        Case FlowTypeEnum.TYPE_VOLFLOW
                                             TempArray(p) = JctStep * PumpObj.BEP_Flow * Units_Mod.Convert_To_CFS(PumpObj.FlowUnits) * Colfactor
-                                        Case FlowTypeEnum.MassFlow
+                                        Case FlowTypeEnum.TYPE_MASSFLOW
                                             TempArray(p) = JctStep * PumpObj.BEP_Flow / PipeObj(pipeIndex).OutputRhoStatic(2) * Units_Mod.Convert_To_lbm_s(PumpObj.FlowUnits, -1, -1) * Colfactor
                                     End Select
                                 Else
@@ -405,7 +405,7 @@ Partial Module SolveMod
             ' In this case Density holds the current flow, converted into the pump's own flow
             ' units. Dividing by the speed fraction and then by the BEP flow gives the fraction of
             ' BEP. For example, 90 gpm at speed 0.9 gives 100, and 100 / 125 gives 0.8.
-            Case pumpsumOutputEnum.pumpsumCD 'fraction of BEP flow (decimal)
+            Case pumpsumOutputEnum.pumpsumPctBEP 'fraction of BEP flow (decimal)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_decimal(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -415,15 +415,15 @@ Partial Module SolveMod
                         With JctObj(jctIndex)
                             If ((.SpecialConditionSolver = 1) Or (.SpecialConditionSolver = 2) Or (.JctClosedBy <> vbNullString)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf (.JPump.PumpType <> PumpTypeEnum.TurboType) Then
+                            ElseIf (.JPump.PumpType <> PumpTypeEnum.PumpTypeCurve) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf (.JPump.PumpCategory = PumpCategoryEnum.ScrewPump) Then
+                            ElseIf (.JPump.PumpCategory = PumpCategoryEnum.PositiveDisplacement) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
                             Else
                                 PumpObj = .JPump
                                 JctStep = GetPumpSpeed(jctIndex, False) 'need to get current speed
                                 Select Case PumpObj.FlowType '0=volume flowrate, 1=mass flowrate 
-                                    Case FlowTypeEnum.VolumeFlow
+                                    Case FlowTypeEnum.TYPE_VOLFLOW
                                         ' With zero inlet density the volume flow is taken as 0
                                         ' rather than dividing by zero, so the result is 0 and not
                                         ' a marker.
@@ -434,7 +434,7 @@ Partial Module SolveMod
                                         Else
                                             Density = 0
                                         End If
-                                    Case FlowTypeEnum.MassFlow
+                                    Case FlowTypeEnum.TYPE_MASSFLOW
                                         Density = PipeObj(pipeIndex).OutputFlowPipe * Units_Mod.Convert_from_lbm_s(PumpObj.FlowUnits, -1, -1, -1) 'convert to flow units
                                 End Select
                                 'get current flow. Cd = Flow / JctStep 'remove pump speed
@@ -462,7 +462,7 @@ Partial Module SolveMod
             ' marker, whether or not the pump was found. At step 0 nothing has accumulated yet, so
             ' 0 is written. The following cumulative cases use the same rules with a different
             ' accumulator.
-            Case pumpsumOutputEnum.pumpsumVolFlowCum 'vol flow rate cum (ft^3)
+            Case pumpsumOutputEnum.pumpsumVolumeFlowAcc 'vol flow rate cum (ft^3)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_Feet_Cubed(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -490,7 +490,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumMassFlowCum 'mass flow rate cum (lbm)
+            Case pumpsumOutputEnum.pumpsumMassFlowAcc 'mass flow rate cum (lbm)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_lbm(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -516,7 +516,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumOverallPowerCum 'overall power cum (kW_hr)
+            Case pumpsumOutputEnum.pumpsumOverallPowerAcc 'overall power cum (kW_hr)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_kW_hr(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -542,7 +542,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumIdealPowerCum 'ideal power cum (kW_hr)
+            Case pumpsumOutputEnum.pumpsumIdealPowerAcc 'ideal power cum (kW_hr)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_kW_hr(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -568,7 +568,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumShaftPowerCum 'shaft power cum (kW_hr)
+            Case pumpsumOutputEnum.pumpsumShaftPowerAcc 'shaft power cum (kW_hr)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_kW_hr(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -594,7 +594,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumMotorPowerCum 'motor power cum (kW_hr)
+            Case pumpsumOutputEnum.pumpsumMotorPowerAcc 'motor power cum (kW_hr)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_kW_hr(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -620,7 +620,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumDeltaPressureVariable 'DP (psid)
+            Case pumpsumOutputEnum.pumpsumDPo 'DP (psid)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_psid(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -660,7 +660,7 @@ Partial Module SolveMod
                 Next p
             ' The ratio is outlet-pipe stagnation pressure at station 1 over inlet-pipe stagnation
             ' pressure at station 2. For example, 150 / 100 gives 1.5.
-            Case pumpsumOutputEnum.pumpsumPressureRatio 'pressure ratio (dimensionless)
+            Case pumpsumOutputEnum.pumpsumCompRatio 'pressure ratio (dimensionless)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_decimal(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -684,7 +684,7 @@ Partial Module SolveMod
                 Next p
             ' This is the mass counterpart of the BEP flow case. A volume-flow BEP is multiplied
             ' by inlet density, and a mass-flow BEP is only converted to lbm/s.
-            Case pumpsumOutputEnum.pumpsumFlowB1000Loss 'BEP mass flow (lbm/sec)
+            Case pumpsumOutputEnum.pumpsumBEPMass 'BEP mass flow (lbm/sec)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_from_lbm_s(Units, -1, -1, -1) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -694,16 +694,16 @@ Partial Module SolveMod
                         With JctObj(jctIndex)
                             If ((.SpecialConditionSolver = 1) Or (.SpecialConditionSolver = 2) Or (.JctClosedBy <> vbNullString)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf (.JPump.PumpType <> PumpTypeEnum.TurboType) Then
+                            ElseIf (.JPump.PumpType <> PumpTypeEnum.PumpTypeCurve) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
                             Else
                                 PumpObj = .JPump
                                 JctStep = GetPumpSpeed(jctIndex, False) 'need to get current speed
                                 If (PumpObj.BEP_Flow > 0) Then
                                     Select Case PumpObj.FlowType '0=volume flowrate, 1=mass flowrate
-                                        Case FlowTypeEnum.VolumeFlow
+                                        Case FlowTypeEnum.TYPE_VOLFLOW
                                             TempArray(p) = JctStep * PumpObj.BEP_Flow * PipeObj(pipeIndex).OutputRhoStatic(2) * Units_Mod.Convert_To_CFS(PumpObj.FlowUnits) * Colfactor
-                                        Case FlowTypeEnum.MassFlow
+                                        Case FlowTypeEnum.TYPE_MASSFLOW
                                             TempArray(p) = JctStep * PumpObj.BEP_Flow * Units_Mod.Convert_To_lbm_s(PumpObj.FlowUnits, -1, -1) * Colfactor
                                     End Select
                                 Else
@@ -722,7 +722,7 @@ Partial Module SolveMod
                 Next p
             ' The polytropic constant is dimensionless, so neither the calculated nor the grid
             ' value is converted.
-            Case pumpsumOutputEnum.pumpsumPolytropicConst 'pump polytropic constant (dimensionless)
+            Case pumpsumOutputEnum.pumpsumPoly 'pump polytropic constant (dimensionless)
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
                     GetPumpSumJctIndexOrValueFromOutFile(Index, p, RowPumpIndex, CInt(OutType), TimeStep, FoundOutputFile, jctIndex, dP)
@@ -743,7 +743,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumInstalledCost 'installed cost (USD$)
+            Case pumpsumOutputEnum.pumpsumEnergyCost 'installed cost (USD$)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_USDollars(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -764,23 +764,23 @@ Partial Module SolveMod
             ' The four labels map to InOutJctPress columns 1 to 4. Elev chooses which junction
             ' elevation sets the ambient pressure, with 1 for inlet and 2 for outlet as marked
             ' below.
-            Case pumpsumOutputEnum.pumpsumSuctionPressure, pumpsumOutputEnum.pumpsumSuctionPressurepsia, pumpsumOutputEnum.pumpsumSuctionPressurePa, pumpsumOutputEnum.pumpsumSuctionPressurekPa
+            Case pumpsumOutputEnum.pumpsumPStaticIn, pumpsumOutputEnum.pumpsumPStaticOut, pumpsumOutputEnum.pumpsumPStagIn, pumpsumOutputEnum.pumpsumPStagOut
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step inlet and outlet pressure
                     GetPumpSumJctIndexOrValueFromOutFile(Index, p, RowPumpIndex, OutType, TimeStep, FoundOutputFile, jctIndex, dP)
                     If (jctIndex > 0) Then
                         'to get total discharge/suction pressure
                         Select Case OutType
-                            Case pumpsumOutputEnum.pumpsumSuctionPressure 'in
+                            Case pumpsumOutputEnum.pumpsumPStaticIn 'in
                                 JctPsid = InOutJctPress(jctIndex, 1)
                                 Elev = 1
-                            Case pumpsumOutputEnum.pumpsumSuctionPressurepsia 'out
+                            Case pumpsumOutputEnum.pumpsumPStaticOut 'out
                                 JctPsid = InOutJctPress(jctIndex, 2)
                                 Elev = 2
-                            Case pumpsumOutputEnum.pumpsumSuctionPressurePa ' & in
+                            Case pumpsumOutputEnum.pumpsumPStagIn ' & in
                                 JctPsid = InOutJctPress(jctIndex, 3)
                                 Elev = 1
-                            Case pumpsumOutputEnum.pumpsumSuctionPressurekPa ' & out
+                            Case pumpsumOutputEnum.pumpsumPStagOut ' & out
                                 JctPsid = InOutJctPress(jctIndex, 4)
                                 Elev = 2
                         End Select
@@ -818,9 +818,9 @@ Partial Module SolveMod
                                     ' the outlet. This call overwrites jctIndex, which is harmless
                                     ' here because jctIndex was already tested.
                                     Select Case OutType
-                                        Case pumpsumOutputEnum.pumpsumSuctionPressure, pumpsumOutputEnum.pumpsumSuctionPressurePa
+                                        Case pumpsumOutputEnum.pumpsumPStaticIn, pumpsumOutputEnum.pumpsumPStagIn
                                             Elev = 1 'inlet Jct
-                                        Case pumpsumOutputEnum.pumpsumSuctionPressurepsia, pumpsumOutputEnum.pumpsumSuctionPressurekPa
+                                        Case pumpsumOutputEnum.pumpsumPStaticOut, pumpsumOutputEnum.pumpsumPStagOut
                                             Elev = 2 'outlet Jct
                                     End Select
                                     ' In multi-scenario mode, the junction output row is found
@@ -875,9 +875,9 @@ Partial Module SolveMod
                                 With JctObj(jctIndex).JPump
                                     'always F flow
                                     Select Case .FlowType '0=volume flowrate, 1=mass flowrate
-                                        Case FlowTypeEnum.VolumeFlow
+                                        Case FlowTypeEnum.TYPE_VOLFLOW
                                             TempArray(p) = FlowValue * Units_Mod.Convert_To_CFS(.PumpConfig(.CurrentConfig).AORFlowUnits) * Colfactor 'AOR flow to cfs
-                                        Case FlowTypeEnum.MassFlow
+                                        Case FlowTypeEnum.TYPE_MASSFLOW
                                             If (PipeObj(pipeIndex).OutputRhoStatic(2) > 0) Then
                                                 Density = PipeObj(pipeIndex).OutputRhoStatic(2)
                                             Else
@@ -930,18 +930,18 @@ Partial Module SolveMod
                                     TempArray(p) = GetSpecialOutputFlags(3, False)
                                 ElseIf (JctPsid <= 0) Then 'no operating range percentage
                                     TempArray(p) = GetSpecialOutputFlags(3, False)
-                                ElseIf (.JPump.PumpType <> PumpTypeEnum.TurboType) Then
+                                ElseIf (.JPump.PumpType <> PumpTypeEnum.PumpTypeCurve) Then
                                     TempArray(p) = GetSpecialOutputFlags(3, False)
-                                ElseIf (.JPump.PumpCategory = PumpCategoryEnum.ScrewPump) Then
+                                ElseIf (.JPump.PumpCategory = PumpCategoryEnum.PositiveDisplacement) Then
                                     TempArray(p) = GetSpecialOutputFlags(3, False)
                                 Else 'is a turbo pump
                                     PumpObj = .JPump
                                     JctStep = GetPumpSpeed(jctIndex, False) 'need to get current speed
                                     If (PumpObj.BEP_Flow > 0) Then 'operating Q, only using BEP Q as reference
                                         Select Case PumpObj.FlowType '0=volume flowrate, 1=mass flowrate
-                                            Case FlowTypeEnum.VolumeFlow
+                                            Case FlowTypeEnum.TYPE_VOLFLOW
                                                 FlowValue = JctStep * PumpObj.BEP_Flow * Units_Mod.Convert_To_CFS(PumpObj.FlowUnits) 'BEP oper Q to cfs
-                                            Case FlowTypeEnum.MassFlow
+                                            Case FlowTypeEnum.TYPE_MASSFLOW
                                                 FlowValue = JctStep * PumpObj.BEP_Flow / PipeObj(pipeIndex).OutputRhoStatic(2) * Units_Mod.Convert_To_lbm_s(PumpObj.FlowUnits, -1, -1) 'BEP oper Q to cfs
                                         End Select
                                     Else
@@ -966,7 +966,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumVapPress 'density (lbm/ft3)
+            Case pumpsumOutputEnum.pumpsumRhoInlet 'density (lbm/ft3)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_From_lbm_ft3(Units) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
@@ -995,7 +995,7 @@ Partial Module SolveMod
                         End If
                     End If
                 Next p
-            Case pumpsumOutputEnum.pumpsumSpeedPD 'pump speed (rpm)
+            Case pumpsumOutputEnum.pumpsumSpeedRPM 'pump speed (rpm)
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
                     GetPumpSumJctIndexOrValueFromOutFile(Index, p, RowPumpIndex, CInteger(OutType, False), TimeStep, FoundOutputFile, jctIndex, dP)
@@ -1003,11 +1003,11 @@ Partial Module SolveMod
                         With JctObj(jctIndex)
                             If ((.SpecialConditionSolver = 1) Or (.SpecialConditionSolver = 2)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf (JctObj(jctIndex).JPump.PumpType = PumpTypeEnum.VariableSpeed) Then
+                            ElseIf (JctObj(jctIndex).JPump.PumpType = PumpTypeEnum.PumpTypeCurve) Then
                                 TempArray(p) = JctObj(jctIndex).JPump.PD_SpeedRPM
-                            ElseIf (.JPump.PumpType <> PumpTypeEnum.TurboType) Then
+                            ElseIf (.JPump.PumpType <> PumpTypeEnum.PumpTypeCurve) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf (.JPump.PumpCategory = PumpCategoryEnum.ScrewPump) Then
+                            ElseIf (.JPump.PumpCategory = PumpCategoryEnum.PositiveDisplacement) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
                             ElseIf (.JPump.CurrentConfig < 1) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
@@ -1030,7 +1030,7 @@ Partial Module SolveMod
             ' temperature / reference temperature). For example, 3600 × 1.0 / sqrt(540 / 520) ≈
             ' 3533 rpm. The temperatures are held in Object locals, so the division is late-bound
             ' under Option Strict Off.
-            Case pumpsumOutputEnum.pumpsumCI 'Compressor corrected speed (relationship to speed and temperature, rpm)
+            Case pumpsumOutputEnum.pumpsumCorrectedSpeed 'Compressor corrected speed (relationship to speed and temperature, rpm)
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step
                     GetPumpSumJctIndexOrValueFromOutFile(Index, p, RowPumpIndex, CInteger(OutType, False), TimeStep, FoundOutputFile, jctIndex, dP)
@@ -1038,7 +1038,7 @@ Partial Module SolveMod
                         With JctObj(jctIndex)
                             If ((.SpecialConditionSolver = 1) Or (.SpecialConditionSolver = 2)) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
-                            ElseIf (JctObj(jctIndex).JPump.PumpType <> PumpTypeEnum.TurboType) Then
+                            ElseIf (JctObj(jctIndex).JPump.PumpType <> PumpTypeEnum.PumpTypeCurve) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
                             ElseIf (JctObj(jctIndex).JPump.PumpCategory <> PumpCategoryEnum.JOESCompressor) Then
                                 TempArray(p) = GetSpecialOutputFlags(3, False)
@@ -1056,7 +1056,7 @@ Partial Module SolveMod
             ' Corrected flow is mass flow × sqrt(T / Tref) × (Pref / P), using inlet stagnation
             ' values. For example, 10 lbm/s at 540 against 520 and 29.4 against 14.7 psia gives 10
             ' × 1.019 × 0.5 ≈ 5.10 lbm/s.
-            Case pumpsumOutputEnum.pumpsumCTc 'Compressor reference corrected flow (relationship to mass flow and temperature, lbm/s)
+            Case pumpsumOutputEnum.pumpsumCorrectedMassFlow 'Compressor reference corrected flow (relationship to mass flow and temperature, lbm/s)
                 If (ConvertUnits) Then Colfactor = Units_Mod.Convert_from_lbm_s(Units, -1, -1, -1) 'remove conversion done when storing in grid
                 For p = ItemStart To ItemEnd
                     'get data from output file for time step

@@ -138,7 +138,7 @@ Partial Module SolveMod
 						Else
 							' A three-way valve takes its flow from the branch pipe of this row.
 							' Every other valve takes it from its first pipe.
-							If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then
+							If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then
 								PipeIndex = JctObj(ValveJctIndex).PipeIndex(1)
 							Else
 								If RowValveIndex(TempValveIndex) > 0 Then
@@ -199,7 +199,7 @@ Partial Module SolveMod
 									TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 								End If
 							Else
-								If .JctType <> objtypesEnum.JctWyeTeeCV Then
+								If .JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then
 									TempPress = DP_Jct(ValveJctIndex)
 								Else
 									If RowValveIndex(TempValveIndex) > 0 Then
@@ -261,7 +261,7 @@ Partial Module SolveMod
 						' junction (positive signed index), and otherwise the branch pipe of this
 						' row. The outlet uses pipe 1 when it leaves the junction (negative signed
 						' index), and otherwise the branch pipe.
-						If JctObj(ValveJctIndex).JctType = objtypesEnum.JctWyeTeeCV Then
+						If JctObj(ValveJctIndex).JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
 							If OutType = PFDBasicCompVar.outValveSumDin_PressureIn Then
 								' Selects the elevation used for the ambient correction: 1 for the
 								' inlet and 2 for the outlet.
@@ -376,7 +376,7 @@ Partial Module SolveMod
 							TempArray(TempValveIndex) = 0.0#
 						ElseIf JctObj(ValveJctIndex).SpecialConditionSolver = 4 And RowValveIndex(TempValveIndex) < 0 Then
 							TempArray(TempValveIndex) = 0.0#
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctControlValvCV Then 'control valve
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then 'control valve
 							' A closed control valve gets -1 here so that the test after the
 							' branches flags it not applicable.
 							If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_CLOSED Or JctObj(ValveJctIndex).JctClosedBy <> "" Then
@@ -442,7 +442,7 @@ Partial Module SolveMod
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							End If
 						Else
-							If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then 'other components with a get cv by loss type
+							If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then 'other components with a get cv by loss type
 								Cv_Flow_Eff = Cv_From_K_Arrow(ValveJctIndex, -1, AutoCVFactorNegitive, -1)
 							Else
 								' A three-way valve keeps a separate solver Cv for each branch.
@@ -500,7 +500,7 @@ Partial Module SolveMod
 						ElseIf JctObj(ValveJctIndex).GetJctState = jctstatusEnum.jctstatusClosed Then
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						Else
-							If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then
+							If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then
 								TempArray(TempValveIndex) = CommonNumbers.CDouble(CommonStrings.ToSTR(FinalKFactor(ValveJctIndex, False)), False, False)
 							Else
 								If RowValveIndex(TempValveIndex) > 0 Then
@@ -549,7 +549,7 @@ Partial Module SolveMod
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						Else
 							Select Case JctObj(ValveJctIndex).JctType
-								Case objtypesEnum.JctGlobeValveK
+								Case JunctionTypeEnum.VALVE
 									Select Case JctObj(ValveJctIndex).JValve.LossType
 										Case FunctionalLocationEnum.GlobeLoss_K 'K method
 											Cv_Flow_Eff = Cv_From_K_Arrow(ValveJctIndex, -1, AutoCVFactorNegitive, -1)
@@ -578,7 +578,7 @@ Partial Module SolveMod
 										' it into a number that looks valid.
 										TempArray(TempValveIndex) = ConvertFactor * TempArray(TempValveIndex) / AutoDetectMultiplier '& must be divided by AutoDetectedMultiplier
 									End If
-								Case objtypesEnum.JctControlValvCV
+								Case JunctionTypeEnum.CONTROL_VALVE
 									Select Case JctObj(ValveJctIndex).JControlValve.LossType
 										Case FunctionalLocationEnum.GlobeLoss_K 'K method
 											If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_FULL_OPEN_COMPLETE_LIQ_PKG Or JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_FULL_OPEN_COMPLETE_GAS_PKG Then
@@ -629,7 +629,7 @@ Partial Module SolveMod
 									If TempArray(TempValveIndex) > GetSpecialOutputFlags(0, True) Then
 										TempArray(TempValveIndex) = ConvertFactor * TempArray(TempValveIndex) / AutoDetectMultiplier '& must be divided by AutoDetectedMultiplier
 									End If
-								Case objtypesEnum.JctWyeTeeCV
+								Case JunctionTypeEnum.THREE_WAY_VALVE
 									If RowValveIndex(TempValveIndex) > 0 Then
 										PipeIndex = JctObj(ValveJctIndex).PipeIndex(2)
 										' Three-way valves look up each branch against its own
@@ -683,7 +683,7 @@ Partial Module SolveMod
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						Else
 							Select Case JctObj(ValveJctIndex).JctType
-								Case objtypesEnum.JctGlobeValveK
+								Case JunctionTypeEnum.VALVE
 									Cv_Flow_Eff = Cv_From_K_Arrow(ValveJctIndex, -1, AutoCVFactorNegitive, -1)
 									If Cv_Flow_Eff < 0.0# Then
 										TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
@@ -709,7 +709,7 @@ Partial Module SolveMod
 											TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 										End If
 									End If
-								Case objtypesEnum.JctControlValvCV
+								Case JunctionTypeEnum.CONTROL_VALVE
 									Cv_Flow_Eff = Cv_Or_Kv_From_ControlValveTable(ValveJctIndex)
 									If Cv_Flow_Eff < 0.0# Then
 										TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
@@ -726,7 +726,7 @@ Partial Module SolveMod
 											TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 										End If
 									End If
-								Case objtypesEnum.JctWyeTeeCV
+								Case JunctionTypeEnum.THREE_WAY_VALVE
 									If RowValveIndex(TempValveIndex) > 0 Then
 										PipeIndex = JctObj(ValveJctIndex).PipeIndex(2)
 										Cv_Flow_Eff = JctObj(ValveJctIndex).JThreeWayValve.Cv1Solver
@@ -772,7 +772,7 @@ Partial Module SolveMod
 						ElseIf JctObj(ValveJctIndex).SpecialConditionSolver = 4 And RowValveIndex(TempValveIndex) < 0 Then
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						Else
-							If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then
+							If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then
 								PipeIndex = JctObj(ValveJctIndex).PipeIndex(1)
 								Kv_Flow_Eff = FinalKFactor(ValveJctIndex, False)
 							Else
@@ -815,7 +815,7 @@ Partial Module SolveMod
 						ElseIf JctObj(ValveJctIndex).SpecialConditionSolver = 4 And RowValveIndex(TempValveIndex) < 0 Then
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						Else
-							If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then
+							If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then
 								PipeIndex = JctObj(ValveJctIndex).PipeIndex(1)
 								Kv_Flow_Eff = FinalKFactor(ValveJctIndex, False)
 							Else
@@ -861,15 +861,15 @@ Partial Module SolveMod
 						TempArray(TempValveIndex) = 0.0#
 					ElseIf ValveJctIndex > 0 Then
 						Select Case JctObj(ValveJctIndex).JctType
-							Case objtypesEnum.JctGlobeValveK
+							Case JunctionTypeEnum.VALVE
 								TempArray(TempValveIndex) = JctObj(ValveJctIndex).JValve.OutputVolFlowAcc
-							Case objtypesEnum.JctControlValvCV
+							Case JunctionTypeEnum.CONTROL_VALVE
 								TempArray(TempValveIndex) = JctObj(ValveJctIndex).JControlValve.OutputVolFlowAcc
-							Case objtypesEnum.JctCheckValveCV
+							Case JunctionTypeEnum.CHECK_VALVE
 								TempArray(TempValveIndex) = JctObj(ValveJctIndex).JCheckValve.OutputVolFlowAcc
-							Case objtypesEnum.JctReliefValveB
+							Case JunctionTypeEnum.RELIEF_VALVE
 								TempArray(TempValveIndex) = JctObj(ValveJctIndex).JReliefValve.OutputVolFlowAcc
-							Case objtypesEnum.JctWyeTeeCV
+							Case JunctionTypeEnum.THREE_WAY_VALVE
 								' Each branch of a three-way valve keeps its own running total,
 								' chosen by the row sign.
 								If RowValveIndex(TempValveIndex) > 0 Then
@@ -904,15 +904,15 @@ Partial Module SolveMod
 						TempArray(TempValveIndex) = 0.0#
 					ElseIf ValveJctIndex > 0 Then
 						Select Case JctObj(ValveJctIndex).JctType
-							Case objtypesEnum.JctGlobeValveK
+							Case JunctionTypeEnum.VALVE
 								TempArray(TempValveIndex) = JctObj(ValveJctIndex).JValve.OutputMassFlowAcc
-							Case objtypesEnum.JctControlValvCV
+							Case JunctionTypeEnum.CONTROL_VALVE
 								TempArray(TempValveIndex) = JctObj(ValveJctIndex).JControlValve.OutputMassFlowAcc
-							Case objtypesEnum.JctCheckValveCV
+							Case JunctionTypeEnum.CHECK_VALVE
 								TempArray(TempValveIndex) = JctObj(ValveJctIndex).JCheckValve.OutputMassFlowAcc
-							Case objtypesEnum.JctReliefValveB
+							Case JunctionTypeEnum.RELIEF_VALVE
 								TempArray(TempValveIndex) = JctObj(ValveJctIndex).JReliefValve.OutputMassFlowAcc
-							Case objtypesEnum.JctWyeTeeCV
+							Case JunctionTypeEnum.THREE_WAY_VALVE
 								If RowValveIndex(TempValveIndex) > 0 Then
 									TempArray(TempValveIndex) = JctObj(ValveJctIndex).JThreeWayValve.OutputMassFlowAcc1
 								Else
@@ -947,12 +947,12 @@ Partial Module SolveMod
 							ElseIf .SpecialConditionSolver = 4 And RowValveIndex(TempValveIndex) < 0 Then
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							Else
-								If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then
+								If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then
 									If .NumberOfPipes = 2 Then
 										' A type 3 relief valve with two pipes measures its drop
 										' against the solver back pressure instead of the
 										' downstream pipe pressure.
-										UseFRComp = (JctObj(ValveJctIndex).JctType = objtypesEnum.JctReliefValveB AndAlso JctObj(ValveJctIndex).JReliefValve.ValveType = 3)   'aerco relief valve uses back pressure for component with two pipes
+										UseFRComp = (JctObj(ValveJctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE AndAlso JctObj(ValveJctIndex).JReliefValve.ValveType = 3)   'aerco relief valve uses back pressure for component with two pipes
 										If UseFRComp = True Then
 											' Static pressure at the upstream pipe end minus the
 											' downstream value. The order flips with the flow sign
@@ -1026,13 +1026,13 @@ Partial Module SolveMod
 							Else
 								' Three-way valves have no case here and leave the slot unchanged.
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										TempArray(TempValveIndex) = .JValve.FP
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										TempArray(TempValveIndex) = .JControlValve.FP
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										TempArray(TempValveIndex) = .JCheckValve.FP
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										TempArray(TempValveIndex) = .JReliefValve.FP
 								End Select
 							End If
@@ -1054,9 +1054,9 @@ Partial Module SolveMod
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							Else
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										TempArray(TempValveIndex) = .JValve.FR
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_CLOSED Or JctObj(ValveJctIndex).JctClosedBy <> "" Then
 											TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 										ElseIf JctObj(ValveJctIndex).JControlValve.LossType = FunctionalLocationEnum.GlobeLoss_K Or JctObj(ValveJctIndex).JControlValve.LossType = FunctionalLocationEnum.ManufData_Kv Then
@@ -1111,11 +1111,11 @@ Partial Module SolveMod
 										Else 'can not get min Cv
 											TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 										End If
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										TempArray(TempValveIndex) = .JCheckValve.FR
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										TempArray(TempValveIndex) = .JReliefValve.FR
-									Case objtypesEnum.JctWyeTeeCV
+									Case JunctionTypeEnum.THREE_WAY_VALVE
 										TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 								End Select
 							End If
@@ -1137,9 +1137,9 @@ Partial Module SolveMod
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							Else
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										TempArray(TempValveIndex) = .JValve.ReV
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_CLOSED Or JctObj(ValveJctIndex).JctClosedBy <> "" Then
 											TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 										ElseIf JctObj(ValveJctIndex).JControlValve.LossType = FunctionalLocationEnum.GlobeLoss_K Or JctObj(ValveJctIndex).JControlValve.LossType = FunctionalLocationEnum.ManufData_Kv Then
@@ -1164,11 +1164,11 @@ Partial Module SolveMod
 										Else
 											TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 										End If
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										TempArray(TempValveIndex) = .JCheckValve.ReV
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										TempArray(TempValveIndex) = .JReliefValve.ReV
-									Case objtypesEnum.JctWyeTeeCV
+									Case JunctionTypeEnum.THREE_WAY_VALVE
 										TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 								End Select
 							End If
@@ -1188,7 +1188,7 @@ Partial Module SolveMod
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						ElseIf JctObj(ValveJctIndex).SpecialConditionSolver = 4 And RowValveIndex(TempValveIndex) < 0 Then
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctControlValvCV Then 'control valve
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then 'control valve
 							If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_CLOSED Or JctObj(ValveJctIndex).JctClosedBy <> "" Then
 								Cv_Flow_Eff = -1
 							ElseIf JctObj(ValveJctIndex).JControlValve.CvKvFromTable = 1 Then
@@ -1237,7 +1237,7 @@ Partial Module SolveMod
 								TempArray(TempValveIndex) = 0.0#
 							End If
 						Else
-							If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then 'other components with a get cv by loss type
+							If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then 'other components with a get cv by loss type
 								Cv_Flow_Eff = Cv_From_K_Arrow(ValveJctIndex, -1, AutoCVFactorNegitive, -1)
 							Else
 								If RowValveIndex(TempValveIndex) > 0 Then
@@ -1268,7 +1268,7 @@ Partial Module SolveMod
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						ElseIf JctObj(ValveJctIndex).SpecialConditionSolver = 4 And RowValveIndex(TempValveIndex) < 0 Then
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctControlValvCV Then 'control valve
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then 'control valve
 							If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_CLOSED Or JctObj(ValveJctIndex).JctClosedBy <> "" Then
 								kv = -1
 							ElseIf JctObj(ValveJctIndex).JControlValve.LossType = FunctionalLocationEnum.GlobeLoss_K Then
@@ -1327,7 +1327,7 @@ Partial Module SolveMod
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							End If
 						Else
-							If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then 'other components with a get cv by loss type
+							If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then 'other components with a get cv by loss type
 								Cv_Flow_Eff = Cv_From_K_Arrow(ValveJctIndex, -1, AutoCVFactorNegitive, -1)
 								kv = Units_Mod.Cv_To_Kv(Cv_Flow_Eff)
 							Else
@@ -1360,7 +1360,7 @@ Partial Module SolveMod
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						ElseIf JctObj(ValveJctIndex).SpecialConditionSolver = 4 And RowValveIndex(TempValveIndex) < 0 Then
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctControlValvCV Then 'control valve
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then 'control valve
 							If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_CLOSED Or JctObj(ValveJctIndex).JctClosedBy <> "" Then
 								kv = -1
 							ElseIf JctObj(ValveJctIndex).JControlValve.CvKvFromTable = 1 Then
@@ -1404,7 +1404,7 @@ Partial Module SolveMod
 								TempArray(TempValveIndex) = 0.0#
 							End If
 						Else
-							If JctObj(ValveJctIndex).JctType <> objtypesEnum.JctWyeTeeCV Then 'other components with a get cv by loss type
+							If JctObj(ValveJctIndex).JctType <> JunctionTypeEnum.THREE_WAY_VALVE Then 'other components with a get cv by loss type
 								Cv_Flow_Eff = Cv_From_K_Arrow(ValveJctIndex, -1, AutoCVFactorNegitive, -1)
 							Else
 								If RowValveIndex(TempValveIndex) > 0 Then
@@ -1441,7 +1441,7 @@ Partial Module SolveMod
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							Else
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										Select Case .JValve.LossType
 											Case FunctionalLocationEnum.GlobeLoss_K, FunctionalLocationEnum.ManufData_Kv
 												TempArray(TempValveIndex) = .JValve.XT(diaChangeEnum.diaSolver)
@@ -1452,7 +1452,7 @@ Partial Module SolveMod
 											Case Else
 												TempArray(TempValveIndex) = .JValve.XT(diaChangeEnum.diaSolver)
 										End Select
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_CLOSED Or JctObj(ValveJctIndex).JctClosedBy <> "" Then 'check jct closed by field
 											TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 										ElseIf JctObj(ValveJctIndex).JControlValve.LossType = FunctionalLocationEnum.GlobeLoss_K Or JctObj(ValveJctIndex).JControlValve.LossType = FunctionalLocationEnum.ManufData_Kv Then
@@ -1474,7 +1474,7 @@ Partial Module SolveMod
 										Else
 											TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 										End If
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										Select Case .JCheckValve.LossType
 											Case FunctionalLocationEnum.GlobeLoss_K, FunctionalLocationEnum.ManufData_Kv
 												TempArray(TempValveIndex) = .JCheckValve.XtSolver
@@ -1483,7 +1483,7 @@ Partial Module SolveMod
 											Case Else
 												TempArray(TempValveIndex) = .JCheckValve.XtSolver
 										End Select
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										Select Case .JReliefValve.LossType
 											' Relief valves report Xt for loss types K, 5, Kv and
 											' 8, and flag types 1, 3 and 12.
@@ -1494,7 +1494,7 @@ Partial Module SolveMod
 											Case Else
 												TempArray(TempValveIndex) = .JReliefValve.XtSolver
 										End Select
-									Case objtypesEnum.JctWyeTeeCV
+									Case JunctionTypeEnum.THREE_WAY_VALVE
 										TempArray(TempValveIndex) = .JReliefValve.XtSolver
 								End Select
 							End If
@@ -1513,7 +1513,7 @@ Partial Module SolveMod
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 						ElseIf JctObj(ValveJctIndex).SpecialConditionSolver = 4 And RowValveIndex(TempValveIndex) < 0 Then
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctControlValvCV Then 'control valve
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then 'control valve
 							If JctObj(ValveJctIndex).ModelStatus = gJCT_STATUS_CLOSED OrElse JctObj(ValveJctIndex).JctClosedBy <> "" Then
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							ElseIf JctObj(ValveJctIndex).JControlValve.CvKvFromTable = 1 Then
@@ -1530,7 +1530,7 @@ Partial Module SolveMod
 								' this case.
 								Cv_From_K_Arrow(ValveJctIndex, -1, True, TempArray(TempValveIndex))
 							End If
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctReliefValveB Then
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE Then
 							If ReliefValveType(ValveJctIndex) = 3 Then 'AERCO relief valve
 								If ReliefValveJctIsOpen(ValveJctIndex) = True Then
 									If JctObj(ValveJctIndex).JReliefValve.LossType = FunctionalLocationEnum.GlobeLoss_K Then
@@ -1554,9 +1554,9 @@ Partial Module SolveMod
 									Cv_From_K_Arrow(ValveJctIndex, -1, True, TempArray(TempValveIndex))
 								End If
 							End If
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctWyeTeeCV Then
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
 							TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctCheckValveCV Then
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.CHECK_VALVE Then
 							If JctObj(ValveJctIndex).GetJctState = jctstatusEnum.jctstatusClosed Then
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							ElseIf JctObj(ValveJctIndex).JCheckValve.LossType = FunctionalLocationEnum.GlobeLoss_K OrElse JctObj(ValveJctIndex).JCheckValve.LossType = FunctionalLocationEnum.ManufData_Kv Then
@@ -1564,7 +1564,7 @@ Partial Module SolveMod
 							Else
 								Cv_From_K_Arrow(ValveJctIndex, -1, True, TempArray(TempValveIndex))
 							End If
-						ElseIf JctObj(ValveJctIndex).JctType = objtypesEnum.JctGlobeValveK Then
+						ElseIf JctObj(ValveJctIndex).JctType = JunctionTypeEnum.VALVE Then
 							If JctObj(ValveJctIndex).GetJctState = jctstatusEnum.jctstatusClosed Then
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							ElseIf JctObj(ValveJctIndex).JValve.LossType = FunctionalLocationEnum.GlobeLoss_K OrElse JctObj(ValveJctIndex).JValve.LossType = FunctionalLocationEnum.ManufData_Kv Then
@@ -1621,13 +1621,13 @@ Partial Module SolveMod
 								' Three-way valves are not matched here, so XtpValue keeps
 								' whatever an earlier row left.
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										XtpValue = .JValve.XtpSolver
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										XtpValue = .JControlValve.XtpSolver
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										XtpValue = .JCheckValve.XtpSolver
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										XtpValue = .JReliefValve.XtpSolver
 								End Select
 								' FkXt = (γ/1.4)·xTP. For example, γ = 1.3 and xTP = 0.7 give
@@ -1686,13 +1686,13 @@ Partial Module SolveMod
 									End If
 								End If
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										XtpValue = .JValve.XtpSolver
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										XtpValue = .JControlValve.XtpSolver
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										XtpValue = .JCheckValve.XtpSolver
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										XtpValue = .JReliefValve.XtpSolver
 								End Select
 								FkXt = GammaVal / 1.4 * XtpValue
@@ -1742,13 +1742,13 @@ Partial Module SolveMod
 									End If
 								End If
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										XtpValue = .JValve.XtpSolver
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										XtpValue = .JControlValve.XtpSolver
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										XtpValue = .JCheckValve.XtpSolver
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										XtpValue = .JReliefValve.XtpSolver
 								End Select
 								FkXt = GammaVal / 1.4 * XtpValue
@@ -1798,13 +1798,13 @@ Partial Module SolveMod
 									End If
 								End If
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										XtpValue = .JValve.XtpSolver
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										XtpValue = .JControlValve.XtpSolver
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										XtpValue = .JCheckValve.XtpSolver
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										XtpValue = .JReliefValve.XtpSolver
 								End Select
 								FkXt = GammaVal / 1.4 * XtpValue
@@ -1834,13 +1834,13 @@ Partial Module SolveMod
 								TempArray(TempValveIndex) = GetSpecialOutputFlags(specialFlagNAInAllValuesCalc, False)
 							Else
 								Select Case .JctType
-									Case objtypesEnum.JctGlobeValveK
+									Case JunctionTypeEnum.VALVE
 										TempArray(TempValveIndex) = .JValve.XtpSolver
-									Case objtypesEnum.JctControlValvCV
+									Case JunctionTypeEnum.CONTROL_VALVE
 										TempArray(TempValveIndex) = .JControlValve.XtpSolver
-									Case objtypesEnum.JctCheckValveCV
+									Case JunctionTypeEnum.CHECK_VALVE
 										TempArray(TempValveIndex) = .JCheckValve.XtpSolver
-									Case objtypesEnum.JctReliefValveB
+									Case JunctionTypeEnum.RELIEF_VALVE
 										TempArray(TempValveIndex) = .JReliefValve.XtpSolver
 								End Select
 							End If

@@ -95,7 +95,7 @@ Partial Module SolveMod
                             ' For every pump type except centrifugal, the impeller diameter is
                             ' shown only when a current configuration exists and its diameter has
                             ' units. Every other case gets the same special text.
-                            If .PumpType <> PumpTypeEnum.pumptypeCentrifugal Then
+                            If .PumpType <> PumpTypeEnum.PumpTypeCurve Then
                                 TempStrArray(ii) = GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                 If .NumConfigs >= 1 And .CurrentConfig >= 1 Then
                                     If UnitsExist(.PumpConfig(.CurrentConfig).ImpellerDiaUnits) Then
@@ -122,19 +122,19 @@ Partial Module SolveMod
                     If JctSolverIndex > 0 Then
                         ' Pump types not listed here leave the entry unchanged.
                         Select Case JctObj(JctSolverIndex).JPump.PumpType
-                            Case PumpTypeEnum.pumptypeCentrifugal
+                            Case PumpTypeEnum.PumpTypeCurve
                                 TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Compressor/Fan Curve")
-                            Case PumpTypeEnum.pumptypeFixedVolFlow
+                            Case PumpTypeEnum.PumpTypeVolFlow
                                 TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Fixed Vol. Flow")
-                            Case PumpTypeEnum.pumptypeFixedMassFlow
+                            Case PumpTypeEnum.PumpTypeMassFlow
                                 TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Fixed Mass Flow")
                             Case PumpTypeEnum.pumptypeFixedHeadRise
                                 TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Fixed Head Rise")
-                            Case PumpTypeEnum.pumptypeFixedPressRise
+                            Case PumpTypeEnum.PumpTypeFixedPressureRise
                                 TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Fixed Pressure Rise")
-                            Case PumpTypeEnum.pumptypeCompressionRatio
+                            Case PumpTypeEnum.PumpTypeFixedCompressionRatio
                                 TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Fixed Compression Ratio")
-                            Case PumpTypeEnum.pumptypePositiveDisp 'reciciprocating pump
+                            Case PumpTypeEnum.PumpTypeReciprocatingCompressor 'reciciprocating pump
                                 If GetAppNumber() = AppEnum.applVisualHammer Then
                                     TempStrArray(ii) = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Reciprocating Pump")
                                 Else
@@ -187,7 +187,7 @@ Partial Module SolveMod
             LastItemIndex = NumDataObjs
         End If
         Select Case OutType
-            Case GlobalDeclarations.HexEnum.hexSumName 'hex name
+            Case GlobalDeclarations.hexsumOutputEnum.hexsumName 'hex name
                 For ii = StartItemIndex To LastItemIndex
                     Call GetHexSumJctIndexOrValueFromOutFile(Index, ii, RowHexIndex, OutType, 0, False, JctSolverIndex, Value)
                     If JctSolverIndex > 0 Then 'There is a valid pipe object for this row
@@ -216,7 +216,7 @@ Partial Module SolveMod
                         TempStrArray(ii) = GetSpecialOutputTextNA()
                     End If
                 Next
-            Case GlobalDeclarations.HexEnum.hexSumHexType
+            Case GlobalDeclarations.hexsumOutputEnum.hexsumType
                 For ii = StartItemIndex To LastItemIndex
                     Call GetHexSumJctIndexOrValueFromOutFile(Index, ii, RowHexIndex, OutType, 0, False, JctSolverIndex, Value)
                     If JctSolverIndex > 0 Then 'There is a valid pipe object for this row

@@ -336,7 +336,7 @@ Partial Module SolveMod
         Select Case ObjectType
             Case GlobalDeclarations.TransObjTypeEnum.TransObjTypeFluidPipeInfo
                 Select Case ParamID
-                    Case GlobalDeclarations.PipeOutputTypeEnum.PipeOutputType_ConcentrationMassBased, GlobalDeclarations.PipeOutputTypeEnum.PipeOutputType_ConcentrationMoleBased
+                    Case PipeOutputTypeEnum.PipeOutputType_ConcentrationMassBased, PipeOutputTypeEnum.PipeOutputType_ConcentrationMoleBased
                         'Mole fraction coming in
                         Dim SolverArray(ArrayDim) As Double
                         ' Each row fetches its own value. The helper decides per row whether the
@@ -352,7 +352,7 @@ Partial Module SolveMod
                                 TempArray(I) = Value
                             End If
                         Next I
-                    Case GlobalDeclarations.PipeOutputTypeEnum.PipeOutputType_StaticSaturationTemperature, GlobalDeclarations.PipeOutputTypeEnum.PipeOutputType_StagnationSaturationTemperature
+                    Case PipeOutputTypeEnum.PipeOutputType_StaticSaturationTemperature, PipeOutputTypeEnum.PipeOutputType_StagnationSaturationTemperature
                         Dim SolverArray(ArrayDim) As Double
                         For I = StartPoint To EndPoint
                             Call GetFluidPipeIndexOrValueFromOutFile(Index, I, ParamID, FluidIndex, TimeStep, GetDataFromTransientFile, ObjIndexFromOutFile, Value)
@@ -366,7 +366,7 @@ Partial Module SolveMod
 
                             End If
                         Next I
-                    Case GlobalDeclarations.PipeOutputTypeEnum.PipeOutputType_StaticSubCooling, GlobalDeclarations.PipeOutputTypeEnum.PipeOutputType_StagnationSubCooling
+                    Case PipeOutputTypeEnum.PipeOutputType_StaticSubCooling, PipeOutputTypeEnum.PipeOutputType_StagnationSubCooling
                         Dim SolverArray(ArrayDim) As Double
                         For I = StartPoint To EndPoint
                             Call GetFluidPipeIndexOrValueFromOutFile(Index, I, ParamID, FluidIndex, TimeStep, GetDataFromTransientFile, ObjIndexFromOutFile, Value)
@@ -385,7 +385,7 @@ Partial Module SolveMod
             ' junctions leave TempArray untouched.
             Case GlobalDeclarations.TransObjTypeEnum.TransObjTypeFluidJctInfo
                 Select Case ParamID
-                    Case GlobalDeclarations.JctOutputTypeEnum.JctOutputType_ConcentrationMassBased, GlobalDeclarations.JctOutputTypeEnum.JctOutputType_ConcentrationMoleBased
+                    Case JctOutputTypeEnum.JctOutputType_ConcentrationMassBased, JctOutputTypeEnum.JctOutputType_ConcentrationMoleBased
                         'Mole fraction coming in
                         Dim SolverArray(ArrayDim) As Double
                         For I = StartPoint To EndPoint

@@ -338,7 +338,7 @@ Partial Module SolveMod
             ' Only compressors of junction type 17 are checked, and junctions with a special
             ' condition are skipped.
             If JctObj(j).JctType <> 17 Then Continue For
-            If JctObj(j).JPump.PumpCategory <> PumpCategoryENUM.Compressor Then Continue For
+            If JctObj(j).JPump.PumpCategory <> PumpCategoryENUM.CompressorMap Then Continue For
             If JctObj(j).SpecialCondition Then Continue For
 
             ' Flow per machine is the flow in the first connected pipe divided by the number of

@@ -47,7 +47,7 @@ Partial Module SolveMod
                     MsgArgument.Add(Format(RunTerminatedTime * Convert_From_seconds(TransientControl.TimeStepUnits), "0.00000E+00"))
                     MsgArgument.Add(TransientControl.TimeStepUnits)
                     MessageManager.addMessage(MessageMgr.messageTypeEnum.UserCancelledPartialOutput, MsgArgument)
-                Case SolverErrorEnum.NONE
+                Case SolverErrorEnum.NO_ERRORS
                     'Do nothing. These are handled elsewhere
                 Case Else
                     Message1 = "*** " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "CRITICAL WARNING") & "*** "
@@ -61,7 +61,7 @@ Partial Module SolveMod
 
             ' Message2 is only set in the error branches. A cancelled run with kept output adds
             ' its message but writes no warning lines to the list.
-            If (SolverError <> SolverErrorEnum.NONE) AndAlso Message2 IsNot Nothing Then
+            If (SolverError <> SolverErrorEnum.NO_ERRORS) AndAlso Message2 IsNot Nothing Then
                 If Not BatchMode Or BatchExport Then
                     Lst.Items.Add(Message1 & GetErrorMessage(SolverError))
                     Lst.Items.Add(Message2)

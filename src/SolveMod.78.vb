@@ -459,7 +459,7 @@ Partial Module SolveMod
                         With JctObj(JctIndex).JPump
                             If .TransientExists Then
                                 Select Case .PumpType
-                                    Case pumpTypeEnum.FixedSpeedPump
+                                    Case pumpTypeEnum.PumpTypeCurve
 
                                         Select Case .ControlType
 
@@ -553,7 +553,7 @@ Partial Module SolveMod
 
                                         End Select
 
-                                    Case pumpTypeEnum.CompressorPump
+                                    Case pumpTypeEnum.PumpTypeCurve
 
                                         .PumpFlowSolver = GetControlParameterValue(JctIndex, TempTime, .SteadyFlowOnePump, 0) * .NumberParallelPumps
                                         .PumpFlowSolver = .PumpFlowSolver * .SlurryFlowMultiplier

@@ -103,7 +103,7 @@ Partial Module SolveMod
 
                     For i = LoopStart To LoopEnd
                         If JctObj(i).JctType = JcttypeEnum.jctPump Then
-                            If JctObj(i).JPump.PumpType = PumpTypeEnum.pumtypeCentrifugal Then
+                            If JctObj(i).JPump.PumpType = PumpTypeEnum.PumpTypeCurve Then
                                 PipeIndex(1) = i
                                 GetJctOutputVars(TempArray, JunctionOutputEnum.joutEff, Units, i, True, -1, UseOutputFile, 3, True)
                                 ' The value the call just wrote into TempArray(i) is read back

@@ -259,7 +259,7 @@ nexthmm:
             If (JctObj(i).JctType = JctType.Pump) Then
                 With JctObj(i).JPump
                     ' Only centrifugal compressors with PowerType 1 are updated.
-                    If (.PumpType = PumpTypeEnum.CenCompressor And .PowerType = 1) Then 'Compressor calculated BHP and BEP Efficiency before soling energy equations
+                    If (.PumpType = PumpTypeEnum.PumpTypeCurve And .PowerType = 1) Then 'Compressor calculated BHP and BEP Efficiency before soling energy equations
                         ' Density is taken at end 2 of the junction's first connected pipe.
                         .UpdateBEP(.CurrentConfig, 0.0#, PipeObj(JctObj(i).PipeIndex(1)).OutputRhoStatic(2), 100.0#)
                     End If

@@ -376,17 +376,17 @@ Module Solver3
     Friend Function GetPipeIndexForArea(ByVal jct As Integer) As Integer
 
         Select Case JctObj(jct).JctType
-            Case ComponentData.objtypesEnum.objtypeBranch,
-                 ComponentData.objtypesEnum.objtypeReservoir,
-                 ComponentData.objtypesEnum.objtypePressureKnown,
-                 ComponentData.objtypesEnum.objtypeDeadEnd,
-                 ComponentData.objtypesEnum.objtypeSpray,
+            Case JunctionTypeEnum.BRANCH,
+                 JunctionTypeEnum.TANK,
+                 JunctionTypeEnum.PRESSURE_KNOWN,
+                 JunctionTypeEnum.DEAD_END,
+                 JunctionTypeEnum.SPRAY,
                  ComponentData.objtypesEnum.objtypeSupplyBoundary,
                  ComponentData.objtypesEnum.objtypeDischargeBoundary,
-                 ComponentData.objtypesEnum.objtypeVolumeBalance,
-                 ComponentData.objtypesEnum.objtypeSeparator,
-                 ComponentData.objtypesEnum.objtypeGasAccumulator,
-                 ComponentData.objtypesEnum.objtypeClosedEnd
+                 JunctionTypeEnum.VOLUME_BALANCE,
+                 JunctionTypeEnum.SEPARATOR_JCT,
+                 JunctionTypeEnum.GAS_ACCUMULATOR,
+                 JunctionTypeEnum.DEAD_END
 
 
             Case Else
@@ -422,7 +422,7 @@ Module Solver3
 
         With JctCommon
             Select Case .JctType
-                Case ComponentData.objtypesEnum.objtypeBranch
+                Case JunctionTypeEnum.BRANCH
                     BaseValue = .JBranch.BoundaryFlowSolver
                     ' With PctDependentValues 0 the value is used as is. Otherwise it becomes a
                     ' fraction of the steady value: a flow of 80 against a steady flow of 100
@@ -431,9 +431,9 @@ Module Solver3
                     Else
                         BaseValue = BaseValue / .JBranch.SteadyFlow
                     End If
-                Case ComponentData.objtypesEnum.objtypeCheckValve
+                Case JunctionTypeEnum.CHECK_VALVE
 
-                Case ComponentData.objtypesEnum.objtypeFlowKnown
+                Case JunctionTypeEnum.FLOW_KNOWN
                     BaseValue = .JFlowKnown.FlowSolver
                     If .JFlowKnown.PctDependentValues = 0 Then
                     Else
@@ -442,7 +442,7 @@ Module Solver3
                         BaseValue = .JFlowKnown.FlowSolver / (.JFlowKnown.SteadyFlow * .JFlowKnown.SlurryFlowMultiplier)
                     End If
 
-                Case ComponentData.objtypesEnum.objtypevalve
+                Case JunctionTypeEnum.VALVE
                     With .JValve
                         Select Case .LossType
                             Case ValveKTypes.typevalveCV
@@ -526,7 +526,7 @@ Module Solver3
                     Else
                         BaseValue = .JControlValve.LastCv
                     End If
-                Case ComponentData.objtypesEnum.objtypeCompressor
+                Case JunctionTypeEnum.PUMP
                     If JctCommon.JPump.PumpType = PumpTypes.typePump Then
                         ' Pressure-controlled pumps that are not controlling the transient return
                         ' 0 at once and skip the table lookup.
@@ -580,7 +580,7 @@ Module Solver3
                             BaseValue = BaseValue / JctCommon.JPump.SteadyFlowOnePump
                         End If
                     End If
-                Case ComponentData.objtypesEnum.objtypePressureKnown
+                Case JunctionTypeEnum.PRESSURE_KNOWN
 
                     If JctCommon.JPresKnown.PctDependentValues = 0 Then
                         BaseValue = JctCommon.JPresKnown.LastPressure
@@ -588,33 +588,33 @@ Module Solver3
                         BaseValue = JctCommon.JPresKnown.LastPressure / JctCommon.JPresKnown.PressureSolver
                     End If
 
-                Case ComponentData.objtypesEnum.objtypeReliefValve
+                Case JunctionTypeEnum.RELIEF_VALVE
 
-                Case ComponentData.objtypesEnum.objtypeReservoir
+                Case JunctionTypeEnum.TANK
 
-                Case ComponentData.objtypesEnum.objtypeSpray
+                Case JunctionTypeEnum.SPRAY
                     If JctCommon.JSpray.PctDependentValues = 0 Then
                         BaseValue = JctCommon.JSpray.LastCdA
                     Else
                         BaseValue = JctCommon.JSpray.LastCdA / JctCommon.JSpray.SteadyCdA
                     End If
-                Case ComponentData.objtypesEnum.objtypeVolumeBalance
+                Case JunctionTypeEnum.VOLUME_BALANCE
 
-                Case ComponentData.objtypesEnum.objtypeAreaChange
+                Case JunctionTypeEnum.AREA_CHANGE
 
-                Case ComponentData.objtypesEnum.objtypeBend
+                Case JunctionTypeEnum.ELBOW
 
-                Case ComponentData.objtypesEnum.objtypeDeadEnd
+                Case JunctionTypeEnum.DEAD_END
 
                 Case ComponentData.objtypesEnum.objtypeBalance
 
-                Case ComponentData.objtypesEnum.objtypeHeatExchanger
+                Case JunctionTypeEnum.HEAT_EXCH
 
-                Case ComponentData.objtypesEnum.objtypeOrifice
+                Case JunctionTypeEnum.ORIFICE
 
-                Case ComponentData.objtypesEnum.objtypeScreen
+                Case JunctionTypeEnum.SCREEN_LOSS
 
-                Case ComponentData.objtypesEnum.objtypeTeeWye
+                Case JunctionTypeEnum.TEE_AND_WYE
 
             End Select
         End With
@@ -1045,19 +1045,19 @@ Module Solver3
         With JctObj(JunctionIndex)
             Select Case LocalEvent
                 Case eventEnum.eventPumpSpeed
-                    If .JctType = ComponentData.objtypesEnum.objtypeCompressor Then
+                    If .JctType = JunctionTypeEnum.PUMP Then
                         Return ""
                     End If
                     Return "This event requires the targeted junction to be a Compressor."
 
                 Case eventEnum.eventCheckValve
-                    If .JctType = ComponentData.objtypesEnum.objtypeCheckValve Then
+                    If .JctType = JunctionTypeEnum.CHECK_VALVE Then
                         Return ""
                     End If
                     Return "This event requires Junction " & .Number & " to be a Check Valve."
 
                 Case eventEnum.eventReliefValve
-                    If .JctType = ComponentData.objtypesEnum.objtypeReliefValve Then
+                    If .JctType = JunctionTypeEnum.RELIEF_VALVE Then
                         Return ""
                     End If
                     Return "This event requires Junction " & .Number & " to be a Relief Valve."
@@ -1073,19 +1073,19 @@ Module Solver3
                     Return ""
 
                 Case eventEnum.eventSprayOutflow
-                    If .JctType = ComponentData.objtypesEnum.objtypeSpray Then
+                    If .JctType = JunctionTypeEnum.SPRAY Then
                         Return ""
                     End If
                     Return "This event requires Junction " & .Number & " to be a Spray Discharge."
 
                 Case eventEnum.eventReservoirGradeline, eventEnum.eventReservoirSurfacePressure, eventEnum.eventReservoirTemperature, eventEnum.eventReservoirGasMass
-                    If .JctType = ComponentData.objtypesEnum.objtypeReservoir Then
+                    If .JctType = JunctionTypeEnum.TANK Then
                         Return ""
                     End If
                     Return "This event requires Junction " & .Number & " to be a Reservoir."
 
                 Case eventEnum.eventReservoirLiquidHeight
-                    If .JctType = ComponentData.objtypesEnum.objtypeReservoir Then
+                    If .JctType = JunctionTypeEnum.TANK Then
                         'INFINITE RESERVOIRS DON'T PROVIDE LIQUID HEIGHT
                         If .JTank.TankType = 0 Then
                             Return "This event checks liquid height. However, Junction " & .Number & " is an Infinite Reservior, which does not provide liquid height."
@@ -1095,7 +1095,7 @@ Module Solver3
                     Return "This event requires Junction " & .Number & " to be a Reservoir."
 
                 Case eventEnum.eventReservoirLiquidVolume
-                    If .JctType = ComponentData.objtypesEnum.objtypeReservoir Then
+                    If .JctType = JunctionTypeEnum.TANK Then
                         'INFINITE RESERVOIRS DON'T PROVIDE LIQUID VOLUME
                         If .JTank.TankType = 0 Then
                             Return "This event checks liquid volume. However, Junction " & .Number & " is an Infinite Reservior, which does not provide liquid volume."
@@ -1106,7 +1106,7 @@ Module Solver3
 
                 Case eventEnum.eventValvePercentOpen
                     Select Case .JctType
-                        Case ComponentData.objtypesEnum.objtypevalve
+                        Case JunctionTypeEnum.VALVE
                             If .JValve.OpenPctInfo.NumDataPoints = 0 Then
                                 Return "This event checks valve percent open data. However, Junction " & .Number & " does not have percent open data."
                             End If
@@ -1122,7 +1122,7 @@ Module Solver3
 
                 Case eventEnum.eventValveCv, eventEnum.eventValveKv
                     Select Case .JctType
-                        Case ComponentData.objtypesEnum.objtypevalve, ComponentData.objtypesEnum.objtypeControlValve, ComponentData.objtypesEnum.objtypeCheckValve, ComponentData.objtypesEnum.objtypeReliefValve
+                        Case JunctionTypeEnum.VALVE, ComponentData.objtypesEnum.objtypeControlValve, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE
                             Return ""
                     End Select
                     Return "This event requires Junction " & .Number & " to be a Valve, Control Valve, Check Valve, or Relief Valve."
@@ -1181,9 +1181,9 @@ Module Solver3
         JctCommon = JctObj(JctIndex)
 
         Select Case JctCommon.JctType
-            Case ComponentData.objtypesEnum.objtypeTeeWye
+            Case JunctionTypeEnum.TEE_AND_WYE
                 CanFlowGoThroughJct = True
-            Case ComponentData.objtypesEnum.objtypeReliefValve
+            Case JunctionTypeEnum.RELIEF_VALVE
                 Select Case JctCommon.JReliefValve.ValveType
                     Case CheckFailCondition.FailAtClosed, CheckFailCondition.FailAtOpen
                         If JctCommon.SpecialConditionSolver = SpecialConditionEnum.SPECIALCOND_OPEN Then
@@ -1198,7 +1198,7 @@ Module Solver3
                     Case CheckFailCondition.FailAtScheduled
                         CanFlowGoThroughJct = True
                 End Select
-            Case ComponentData.objtypesEnum.objtypeSpray
+            Case JunctionTypeEnum.SPRAY
                 'ONE LEG OF THE SPRAY DISCHARGE MAY BE CONSIDERED CLOSED
                 If JctCommon.NumberOfPipes = 1 Then
                     If JctCommon.SpecialConditionSolver = SpecialConditionEnum.SPECIALCOND_CLOSED Then
@@ -1208,7 +1208,7 @@ Module Solver3
                     'TWO PIPES EXIST AT THE SPRAY DISCHARGE JUNCTION
                     CanFlowGoThroughJct = True
                 End If
-            Case ComponentData.objtypesEnum.objtypeClosedEnd
+            Case JunctionTypeEnum.DEAD_END
                 CanFlowGoThroughJct = False
 
             Case Else
@@ -1346,7 +1346,7 @@ Module Solver3
     Friend Function ControlledPumpsExist() As Boolean
 
         ControlledPumpsExist = False
-        For i As Integer = 1 To ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeCompressor)
+        For i As Integer = 1 To ComponentData.NumberOfComponentTypes(JunctionTypeEnum.PUMP)
             With JctPump(i).JPump
                 If .IsFixedFlowPump Then
                     ControlledPumpsExist = True
@@ -1930,7 +1930,7 @@ Module Solver3
                         'NO PROBLEM IF DENSITY CHANGES
                         FoundBadValues = False
 
-                    Case ComponentData.objtypesEnum.objtypeTeeWye
+                    Case JunctionTypeEnum.TEE_AND_WYE
                         ' At a tee or wye, a density change is accepted only when all open pipes
                         ' carry the same fluid.
                         If DataConsistent = True Then FoundBadValues = False
@@ -2424,7 +2424,7 @@ Module Solver3
         JctCommon = JctObj(JctIndex)
 
         With JctCommon
-            If .JctType = ComponentData.objtypesEnum.objtypeCompressor Then
+            If .JctType = JunctionTypeEnum.PUMP Then
                 With .JPump
                     If .NumConfigs >= 2 Then    'ONLY CHECK IF THERE ARE AT LEAST 2 CONFIGURATIONS
                         For ItemIndex = 1 To .NumConfigs

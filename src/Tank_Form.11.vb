@@ -218,6 +218,14 @@ Partial Friend Class Tank_Form
         isShown = True
     End Sub
 
+    ''' <summary>
+    ''' Coming back to the window redraws the highlighting of the required inputs, as a change of
+    ''' them does.
+    ''' </summary>
+    Private Sub TankForm_Enter(sender As Object, e As EventArgs) Handles Me.Enter
+        If HighlightOn Then ToggleHighlightTwice()
+    End Sub
+
 #End Region
 
 #Region "Flex Grid Events"

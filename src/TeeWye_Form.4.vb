@@ -11,7 +11,7 @@ Partial Friend Class TeeWye_Form
 	'   Generate the Control Arrangement Diagram
 	'==========================================================
 	Private Function GetArrangementDiagram(Tee As Integer) As Bitmap
-		Dim OutputBitmap As Bitmap, OverlayImage As Bitmap, g As Graphics
+		Dim OutputBitmap As Bitmap, OverlayImage As Bitmap, g As System.Drawing.Graphics
 		Dim TX As Single, TY As Single
 		Dim PosA As Point, PosB As Point, PosC As Point, PosAlpha As Point, PosCCurve As Point, PosDelta As Point
 		Dim RotateFlag As Boolean
@@ -20,7 +20,7 @@ Partial Friend Class TeeWye_Form
 		' All drawing goes onto a copy of the background, and the returned bitmap belongs to the
 		' caller.
 		OutputBitmap = My.Resources.Tee_Background.Clone
-		g = Graphics.FromImage(OutputBitmap)
+		g = System.Drawing.Graphics.FromImage(OutputBitmap)
 
 		TX = 64
 		TY = 64

@@ -454,7 +454,7 @@ Partial Friend Class TransferPipeLayout_Form
         TempJct.Size = New SizeF(32.0, 32.0)
         ' The 32 by 32 icon is centred on the object's centre point.
         TempJct.Center = CType(pobj.PCFPointCenter().pointCartesian, PointF)
-        If Junctiontype = JunctionTypeEnum.JunctionTypeNoneDoNotDraw Then
+        If Junctiontype = JunctionTypeEnum.None Then
             TempJct.Image = Nothing
         Else
             TempJct.Image = GetJunctionIcon(Junctiontype, ToolboxData(Junctiontype).UserDefaultIcon, ToolboxData(Junctiontype).UserDefaultRotation, Color.LightGreen, False)

@@ -21,7 +21,7 @@ Partial Friend Class TransferPipeLayout_Form
         If commit Then
             ' NoJunction or an empty center point exits before MaxJctIndex is incremented, so
             ' skipped objects consume no index.
-            If Junctiontype = JunctionTypeEnum.NoJunction Then
+            If Junctiontype = JunctionTypeEnum.None Then
                 Exit Sub
             End If
             Dim newPoint As PointF = pObj.PCFPointCenter().pointCartesian

@@ -285,7 +285,7 @@ Friend Class TempGroup : Inherits GoTextNode
 
     End Sub
 
-    Public Overrides Sub Paint(g As Graphics, view As GoView)
+    Public Overrides Sub Paint(g As System.Drawing.Graphics, view As GoView)
         If Document IsNot Nothing Then
             ' The font is 8 divided by the view scale, e.g. 4 at scale 2, so the label keeps the
             ' same size on screen at any zoom.

@@ -6,6 +6,13 @@ Module TransientEventMod
     Friend TransientEventSimpleList As New TransientEventSimpleCollection
     Friend TransientEventMultiConditionList As New TransientEventMultiConditionCollection
 
+    ' Transient initiation (AbsoluteTime): 0 start time, 1 single event, 2 dual cyclic events,
+    ' 3 dual sequential events, as the junction windows store it.
+    Friend Const TRANS_INIT_TIME As Integer = 0
+    Friend Const TRANS_INIT_SINGLE_EVENT As Integer = 1
+    Friend Const TRANS_INIT_CYCLIC_DUAL As Integer = 2
+    Friend Const TRANS_INIT_SEQUENTIAL_DUAL As Integer = 3
+
     ''' <summary>
     ''' Replaces the contents of target with a new TransientEventSimple built from each source
     ''' event's BuildData, under the same IDs. Source and target must be different collections,

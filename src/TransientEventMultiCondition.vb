@@ -50,7 +50,7 @@ Friend Class TransientEventMultiCondition
 		Dim intbuf As Integer
 		Dim CharsRead As Integer
 		Dim loc As Integer = 1
-		Dim Fluid As Integer = GlobalDeclarations.sepTypeEnum.sepDefault
+		Dim Fluid As Integer = GlobalDeclarations.sepTypeEnum.SepTypeComma
 		Dim Count As Integer
 
 		' The first integer is the record version. It is read into intbuf and overwritten at

@@ -37,7 +37,7 @@ Dim intbuf As Integer
 Dim sngbuf As Single
 Dim CharsRead As Integer
 Dim loc As Integer = 1
-Dim Fluid As Integer = GlobalDeclarations.sepTypeEnum.sepDefault
+Dim Fluid As Integer = GlobalDeclarations.sepTypeEnum.SepTypeComma
 Dim eParameter As eventEnum
 Dim eOperator As operatorEnum
 Dim sValue As Single

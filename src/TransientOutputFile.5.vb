@@ -334,40 +334,40 @@ Partial Friend Class TransientOutputFile
         If IsAutomatedSizingUsedAny() Then
             ' Sized to the SedimentTrap enum value, which is why cost types above it are skipped.
             ' Indexing with them would fall outside the array.
-            ReDim PipeParamRecOrderCostReport(optobjCostTypeEnum.optobjCostTypeSedimentTrap)
+            ReDim PipeParamRecOrderCostReport(optobjCostTypeEnum.optobjCostTypeLastValue)
             ' Below level 2 both cost counts stay 0, so WriteCostReportData writes nothing.
             If OptimizationData.OptimizeLevel >= 2 Then
                 For Pcnt = 1 To OptimizationData.NumObjectiveCostTypes
                     ' Operation cost is never stored per pipe, but junctions below do keep it.
-                    If OptimizationData.ObjectiveCostType(Pcnt) <= optobjCostTypeEnum.optobjCostTypeSedimentTrap And OptimizationData.ObjectiveCostType(Pcnt) <> optobjCostTypeEnum.optobjCostTypeOperation Then
+                    If OptimizationData.ObjectiveCostType(Pcnt) <= optobjCostTypeEnum.optobjCostTypeLastValue And OptimizationData.ObjectiveCostType(Pcnt) <> optobjCostTypeEnum.optobjCostTypeOperation Then
                         NumParamsPerPipeCostReport += 1
                         PipeParamRecOrderCostReport(OptimizationData.ObjectiveCostType(Pcnt)) = NumParamsPerPipeCostReport
                     End If
                 Next
             End If
-            ReDim JctParamRecOrderCostReport(optobjCostTypeEnum.optobjCostTypeSedimentTrap)
+            ReDim JctParamRecOrderCostReport(optobjCostTypeEnum.optobjCostTypeLastValue)
             If OptimizationData.OptimizeLevel >= 2 Then
                 For Pcnt = 1 To OptimizationData.NumObjectiveCostTypes
-                    If OptimizationData.ObjectiveCostType(Pcnt) <= optobjCostTypeEnum.optobjCostTypeSedimentTrap Then
+                    If OptimizationData.ObjectiveCostType(Pcnt) <= optobjCostTypeEnum.optobjCostTypeLastValue Then
                         NumParamsPerJctCostReport += 1
                         JctParamRecOrderCostReport(OptimizationData.ObjectiveCostType(Pcnt)) = NumParamsPerJctCostReport
                     End If
                 Next
             End If
         Else
-            ReDim PipeParamRecOrderCostReport(optobjCostTypeEnum.optobjCostTypeSedimentTrap)
+            ReDim PipeParamRecOrderCostReport(optobjCostTypeEnum.optobjCostTypeLastValue)
             If CostSettings.CostLevel >= 2 Then
                 For Pcnt = 1 To CostSettings.NumCostTypes
-                    If CostSettings.CostType(Pcnt) <= optobjCostTypeEnum.optobjCostTypeSedimentTrap And CostSettings.CostType(Pcnt) <> optobjCostTypeEnum.optobjCostTypeOperation Then
+                    If CostSettings.CostType(Pcnt) <= optobjCostTypeEnum.optobjCostTypeLastValue And CostSettings.CostType(Pcnt) <> optobjCostTypeEnum.optobjCostTypeOperation Then
                         NumParamsPerPipeCostReport += 1
                         PipeParamRecOrderCostReport(CostSettings.CostType(Pcnt)) = NumParamsPerPipeCostReport
                     End If
                 Next
             End If
-            ReDim JctParamRecOrderCostReport(optobjCostTypeEnum.optobjCostTypeSedimentTrap)
+            ReDim JctParamRecOrderCostReport(optobjCostTypeEnum.optobjCostTypeLastValue)
             If CostSettings.CostLevel >= 2 Then
                 For Pcnt = 1 To CostSettings.NumCostTypes
-                    If CostSettings.CostType(Pcnt) <= optobjCostTypeEnum.optobjCostTypeSedimentTrap Then
+                    If CostSettings.CostType(Pcnt) <= optobjCostTypeEnum.optobjCostTypeLastValue Then
                         NumParamsPerJctCostReport += 1
                         JctParamRecOrderCostReport(CostSettings.CostType(Pcnt)) = NumParamsPerJctCostReport
                     End If
@@ -406,7 +406,7 @@ Partial Friend Class TransientOutputFile
         If NumParamsPerPipeCostReport + NumParamsPerJctCostReport = 0 Then Exit Sub
         'NOTE: all cost data written as singles for space savings
 
-        For Costphase As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeSedimentTrap
+        For Costphase As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeLastValue
             If PipeParamRecOrderCostReport(Costphase) > 0 Then
                 For CompCnt As Integer = 1 To MaxPipeIndex
                     DollarDec = PipeObj(CompCnt).GetCostForType(Costphase, objtypePipe)
@@ -419,7 +419,7 @@ Partial Friend Class TransientOutputFile
                 Next
             End If
         Next
-        For Costphase As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeSedimentTrap
+        For Costphase As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeLastValue
             If JctParamRecOrderCostReport(Costphase) > 0 Then
                 For CompCnt As Integer = 1 To MaxJctIndex
                     DollarDec = JctObj(CompCnt).GetCostForType(Costphase)
@@ -434,7 +434,7 @@ Partial Friend Class TransientOutputFile
         Next
         ' This reuses the pipe selection, so fitting costs appear exactly for the cost types
         ' enabled for pipes.
-        For Costphase As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeSedimentTrap
+        For Costphase As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeLastValue
             If PipeParamRecOrderCostReport(Costphase) > 0 Then
                 For CompCnt As Integer = 1 To MaxPipeIndex
                     DollarDec = PipeObj(CompCnt).GetCostForType(Costphase, objtypeAddLoss)

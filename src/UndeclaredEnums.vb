@@ -1654,7 +1654,7 @@ Public Enum UnitsFamilyEnum
     Resistance = 18
 End Enum
 
-''' <summary>Used in ControlValve.vb, Pump.10.vb.</summary>
+''' <summary>Used in ControlValve.vb, OutputControl_Form.13.vb, Pump.10.vb.</summary>
 Public Enum UnitsFamily
     UnitsControlValveCvcBackPressure
     UnitsControlValveCvcUpstream
@@ -2038,22 +2038,6 @@ Public Enum OutputParameterIndexEnum
     jctOutSizingMsg
 End Enum
 
-''' <summary>Used in Output_Mod.3.vb.</summary>
-Public Enum OutputGroupEnum
-    Pressure
-    Flow
-    Temperature
-    Enthalpy
-    Density
-    Entropy
-    Transport
-    Fluid
-    Geometry
-    Thermal
-    Sizing
-    Other
-End Enum
-
 ''' <summary>Used in Optimization_Mod.22.vb, Optimization_Mod.26.vb.</summary>
 Public Enum OptimizationLevelEnum
     OptimizePipes
@@ -2264,16 +2248,6 @@ Public Enum eGSCGoalObject
     eGroupMaxMin
     eGroupSum
     ePipe
-End Enum
-
-''' <summary>Used in Bend_Form.5.vb.</summary>
-Public Enum bendTypeEnum
-    bendTypeSmooth
-    bendTypeStandard
-    bendTypeMitre
-    bendTypeUser
-    bendTypeDarby3K
-    bendTypeEquivLength
 End Enum
 
 ''' <summary>Used in CurveFit_Form.29.vb, Junction_Mod.8.vb, Optimization_Mod.13.vb.</summary>
@@ -3209,7 +3183,7 @@ Public Enum StartTransientOnEventConstants
     DualSequential
 End Enum
 
-''' <summary>Used in AS_SolutionMethodUC.4.vb, SOLVMOD2.24.vb, SolveMod.65.vb and 1 more.</summary>
+''' <summary>Used in AS_SolutionMethodUC.4.vb, AS_SolutionMethodUC.6.vb, SOLVMOD2.24.vb and 2 more.</summary>
 Public Enum SolutionMethodEnum
     SolutionMethod_SolveAutomatic
     LinearTheory
@@ -4074,11 +4048,6 @@ Public Enum PumpOptimizeFlagEnum
     eOPTFlagSized
     eOPTFlagCostInSizing
     eOPTFlagCostReportOnly
-End Enum
-
-''' <summary>Used in Pump.6.vb.</summary>
-Public Enum PumpCategories
-    PositiveDisplacement
 End Enum
 
 ''' <summary>Used in AnalysisSetup_Form.3.vb.</summary>
@@ -5035,7 +5004,7 @@ Public Enum DummyCompSolutionStatusFlag
     SolutionCloseCheckValve
 End Enum
 
-''' <summary>Used in AS_SolutionMethodUC.2.vb.</summary>
+''' <summary>Used in AS_SolutionMethodUC.2.vb, AS_SolutionMethodUC.6.vb.</summary>
 Public Enum DialogType
     YesNo
 End Enum
@@ -5963,8 +5932,8 @@ End Enum
 
 ''' <summary>Used in FileIO_Mod.21.vb.</summary>
 Public Enum CurrentPathTypeEnum
-    CurrentPath
     ChempakFileLoc
+    CurrentPath
 End Enum
 
 ''' <summary>Used in Spray.7.vb.</summary>

@@ -106,7 +106,7 @@ Partial Module Units_Mod
                 bUnitIsAcceptable = True
             Else
                 Select Case UnitFamily(i).UnitType(iUnitIndex).Status
-                    Case unitstatusEnum.unitstatusEnabledVisible
+                    Case unitstatusEnum.unitstatusActive
                         ' enabled, so ok
                         bUnitIsAcceptable = True
                     ' A unit that is visible but not enabled still counts as acceptable.
@@ -209,7 +209,7 @@ Partial Module Units_Mod
             For i = 1 To Local_UnitFamily.NumUnits
                 ' Only EnabledVisible units are listed, unlike FilterUnits, which also accepts
                 ' Visible.
-                If Local_UnitFamily.UnitType(i).Status = unitstatusEnum.unitstatusEnabledVisible Then
+                If Local_UnitFamily.UnitType(i).Status = unitstatusEnum.unitstatusActive Then
                     ' Unit node keys look like "U3-2" for family 3, unit 2, under family key "U3".
                     unitname = "U" & ShowUnitFamily.ToString & "-" & i.ToString
                     If ShowCustomName Then

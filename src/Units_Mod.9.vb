@@ -192,7 +192,7 @@ Partial Module Units_Mod
             .AddUnitType("m3/day", 2, unitstatusEnum.unitstatusActive, "Cubic Meters per Day", 0, unitcommonlevelEnum.unitcommonlevelComplete)
             ' MGD is UnavailableMetric for every VNum, unlike the rows around it, whose status is
             ' Active or follows the VNum branches.
-            .AddUnitType("MGD", 1, unitstatusEnum.unitstatusUnavailableMetric, "Millions (10^6) of Gallons per Day", 0, unitcommonlevelEnum.unitcommonlevelComplete)
+            .AddUnitType("MGD", 1, unitstatusEnum.unitstatusUnavailable, "Millions (10^6) of Gallons per Day", 0, unitcommonlevelEnum.unitcommonlevelComplete)
             .AddUnitType("mm3/sec", 2, unitstatusEnum.unitstatusActive, "Cubic Millimeters per Second", 0, unitcommonlevelEnum.unitcommonlevelComplete)
             .AddUnitType("mm3/min", 2, unitstatusEnum.unitstatusActive, "Cubic Millimeters per Minute", 0, unitcommonlevelEnum.unitcommonlevelComplete)
             .AddUnitType("mm3/hr", 2, unitstatusEnum.unitstatusActive, "Cubic Millimeters per Hour", 0, unitcommonlevelEnum.unitcommonlevelComplete)
@@ -331,7 +331,7 @@ Partial Module Units_Mod
             ' 27, 28, 37 and 43. Each Else branch sets Active, the same value the loop above
             ' already gave.
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -504,7 +504,7 @@ Partial Module Units_Mod
             .FamilyName = "Heat Flux Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -533,7 +533,7 @@ Partial Module Units_Mod
             .FamilyName = "Conductivity Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -556,7 +556,7 @@ Partial Module Units_Mod
             .FamilyName = "Specific Heat Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -575,7 +575,7 @@ Partial Module Units_Mod
             .FamilyName = "Convection Coefficient Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -594,7 +594,7 @@ Partial Module Units_Mod
             .FamilyName = "Resistance Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -661,11 +661,11 @@ Partial Module Units_Mod
             ' Enthalpy is the only family that also becomes UnavailableMetric for VNum 1 and VNum
             ' 9, not just for 18.
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             ElseIf VNum = 1 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             ElseIf VNum = 9 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -695,7 +695,7 @@ Partial Module Units_Mod
             .FamilyName = "Thermal Resistance Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -729,7 +729,7 @@ Partial Module Units_Mod
             .FamilyName = "Heat Rate"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -768,7 +768,7 @@ Partial Module Units_Mod
             .FamilyName = "Temperature Differential Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -789,7 +789,7 @@ Partial Module Units_Mod
             .FamilyName = "Weight per Length Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -808,7 +808,7 @@ Partial Module Units_Mod
             .FamilyName = "Mass Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -959,7 +959,7 @@ Partial Module Units_Mod
             .FamilyName = "Angle Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If
@@ -1051,7 +1051,7 @@ Partial Module Units_Mod
             .FamilyName = "Power per Length Units"
 
             If VNum = 18 Then
-                .FamilyStatus = unitstatusEnum.unitstatusUnavailableMetric
+                .FamilyStatus = unitstatusEnum.unitstatusUnavailable
             Else
                 .FamilyStatus = unitstatusEnum.unitstatusActive
             End If

@@ -1112,7 +1112,7 @@ Module UserLog
         Dim intPos As Integer = 1
         Dim intErrorCode As Integer
         'user name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         Return strParse
 
@@ -1132,10 +1132,10 @@ Module UserLog
         Dim intPos As Integer = 1
         Dim intErrorCode As Integer
         'user name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'computer name 
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         Return strParse
 
@@ -1152,13 +1152,13 @@ Module UserLog
         Dim intPos As Integer = 1
         Dim intErrorCode As Integer
         'user name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'computer name 
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'date
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         Return strParse
 
@@ -1175,16 +1175,16 @@ Module UserLog
         Dim intPos As Integer = 1
         Dim intErrorCode As Integer
         'user name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'computer name 
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'date
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'time
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         Return strParse
 
@@ -1201,38 +1201,38 @@ Module UserLog
         Dim intPos As Integer = 1
         Dim intErrorCode As Integer
         'user name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'computer name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'logon date
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'logon time
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'contact name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'contact phone
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'contact location
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'number of users
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'logoff date
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         ' strParse is cleared before the read so an entry without this field returns "" rather
         ' than the previous field.
         strParse = ""
 
         'logoff time
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
         If intErrorCode Then
             strParse = ""
         End If
@@ -1252,35 +1252,35 @@ Module UserLog
         Dim intPos As Integer = 1
         Dim intErrorCode As Integer
         'user name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'computer name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'logon date
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'logon time
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'contact name
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'contact phone
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'contact location
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         'number of users
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
 
         ' An entry written at log-on has eight fields, so this read fails and "" is returned.
         ' LogUserUsage takes that as no log-off.
         strParse = ""
 
         'logoff date
-        GetStringData(UserInfo, intPos, sepTypeEnum.sepComma, strParse, intErrorCode)
+        GetStringData(UserInfo, intPos, sepTypeEnum.SepTypeComma, strParse, intErrorCode)
         If intErrorCode Then strParse = ""
 
         Return strParse

@@ -358,30 +358,30 @@ Partial Friend Class Valve
 
         ' A specified area or diameter is always listed. The pipe-based base-area settings get
         ' their text only when TypeFlag is 2.
-        If mvarBaseAreaType = GlobalDeclarations.baseAreaTypeEnum.baseAreaTypeSpecifyArea _
-        Or mvarBaseAreaType = GlobalDeclarations.baseAreaTypeEnum.baseAreaTypeSpecifyDiameter Or TypeFlag = 2 Then
+        If mvarBaseAreaType = GlobalDeclarations.baseAreaTypeEnum.baseareaUserArea _
+        Or mvarBaseAreaType = GlobalDeclarations.baseAreaTypeEnum.baseareaUserDiameter Or TypeFlag = 2 Then
             ValveCount = ValveCount + 1
             ValveData(ValveCount) = 110
             Select Case mvarBaseAreaType
-                Case GlobalDeclarations.baseAreaTypeEnum.baseAreaTypeSpecifyArea
+                Case GlobalDeclarations.baseAreaTypeEnum.baseareaUserArea
                     ValveItems(ValveCount) = "Base Area= " & ToSTR(mvarBaseAreaValue) & " " & _
                     GetCustomDisplayUnit(UnitTypeEnum.iArea, mvarBaseAreaUnits)
-                Case GlobalDeclarations.baseAreaTypeEnum.baseAreaTypeSpecifyDiameter
+                Case GlobalDeclarations.baseAreaTypeEnum.baseareaUserDiameter
                     ValveItems(ValveCount) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & _
                     GetCustomDisplayUnit(UnitTypeEnum.iArea, mvarBaseAreaUnits)
-                Case GlobalDeclarations.baseAreaTypeEnum.AreaTypeUpstreamPipe
+                Case GlobalDeclarations.baseAreaTypeEnum.baseareaUpstream
                     If TypeFlag = 2 Then
                         ValveItems(ValveCount) = "Base Area= Upstream Pipe Area"
                     End If
-                Case GlobalDeclarations.baseAreaTypeEnum.AreaTypeDownstreamPipe
+                Case GlobalDeclarations.baseAreaTypeEnum.baseareaDownstream
                     If TypeFlag = 2 Then
                         ValveItems(ValveCount) = "Base Area= Downstream Pipe Area"
                     End If
-                Case GlobalDeclarations.baseAreaTypeEnum.AreaTypeUpstreamPipeReduced
+                Case GlobalDeclarations.baseAreaTypeEnum.baseareaUpstreamReduced
                     If TypeFlag = 2 Then
                         ValveItems(ValveCount) = "Base Area= Upstream Pipe Area Reduced"
                     End If
-                Case GlobalDeclarations.baseAreaTypeEnum.AreaTypeDownstreamPipeReduced
+                Case GlobalDeclarations.baseAreaTypeEnum.baseareaDownstreamReduced
                     If TypeFlag = 2 Then
                         ValveItems(ValveCount) = "Base Area= Downstream Pipe Area Reduced"
                     End If
@@ -479,7 +479,7 @@ Partial Friend Class Valve
         Dim TempLoadFlag As Boolean = LoadFlag
         LoadFlag = True
 
-        If OtherJct.JctType = GlobalDeclarations.JunctionTypeEnum.TypeValve Then
+        If OtherJct.JctType = GlobalDeclarations.JunctionTypeEnum.VALVE Then
             With OtherJct.JValve
                 ' The Settings level copies only the curve-fit and reference-density settings. It
                 ' then returns here, without running any of the steps after the With block.

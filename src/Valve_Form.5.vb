@@ -676,7 +676,7 @@ Partial Friend Class Valve_Form
                         TXT_UserBaseArea.Text = ""
                         CMB_UserBaseAreaUnits.Enabled = False
                         EnableTextBox(TXT_UserBaseArea, False, True, False)
-                    Case BaseAreaTypeEnum.areauser
+                    Case BaseAreaTypeEnum.baseareaUserArea
                         CMB_UserBaseAreaUnits.Enabled = True
                         EnableTextBox(TXT_UserBaseArea, True, True, False)
                         ' The user-area type lists area units, while the diameter type lists
@@ -685,7 +685,7 @@ Partial Friend Class Valve_Form
                         With TXT_UserBaseArea
                             If .Enabled = True And .Visible = True Then .Focus()
                         End With
-                    Case BaseAreaTypeEnum.areadiameter
+                    Case BaseAreaTypeEnum.baseareaUserDiameter
                         CMB_UserBaseAreaUnits.Enabled = True
                         EnableTextBox(TXT_UserBaseArea, True, True, False)
                         Load_Diameter_Units(CMB_UserBaseAreaUnits)

@@ -288,7 +288,7 @@ Partial Friend Class Valve_Form
                 End Select
 
                 Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
-                    Case CInt(BaseAreaTypeEnum.baseAreaInputDiameter), CInt(BaseAreaTypeEnum.baseAreaInputArea)
+                    Case CInt(BaseAreaTypeEnum.baseareaUserDiameter), CInt(BaseAreaTypeEnum.baseareaUserArea)
                         TXT_UserBaseArea.BackColor = JunctionHighlightColor
                 End Select
 

@@ -75,7 +75,7 @@ Partial Friend Class VisualReportControl_Form
             ColorMapValue(ComboItem) = VisualOutput.VRColorMapValue(InOutType, ComboItem)
             ColorMapOperator(ComboItem) = VisualOutput.VRColorMapOper(InOutType, ComboItem)
             ColorMapColor(ComboItem) = VisualOutput.VRColorMapColor(InOutType, ComboItem)
-            AddColorMapToGrid(ComboItem)
+            AddColorMapToGrid(ComboItem, ComboItem)
         Next ComboItem
 
         ' Bits 1 to 4 of VRColorMapOptions drive the four map option boxes in this order.

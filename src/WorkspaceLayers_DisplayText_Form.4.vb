@@ -523,7 +523,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
 
                 Dim EnevecCount As Integer = 0
                 For i = 1 To MaxJctIndex
-                    If JctObj(i).JctType = JunctionTypeEnum.HEAT_EXCHANGER Then EnevecCount += 1
+                    If JctObj(i).JctType = JunctionTypeEnum.HEAT_EXCH Then EnevecCount += 1
                 Next i
 
                 NumObjType = EnevecCount

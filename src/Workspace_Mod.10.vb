@@ -299,7 +299,7 @@ Partial Module Workspace_Mod
                     NumPipes = -1
                 ElseIf .SpecialCondition = 0 Then
                     'do not solve pipes connected to control valves that are closed so show alert immediately
-                    If .JctType = GlobalDeclarations.JunctionTypeEnum.ControlValve Then
+                    If .JctType = GlobalDeclarations.JunctionTypeEnum.CONTROL_VALVE Then
                         ' An open control valve gets an alert status. A closed one keeps its
                         ' current status and only records itself as the closer.
                         If .JControlValve.ValveState <> GlobalDeclarations.ValveStateConstants.ValveClosed Then
@@ -445,7 +445,7 @@ Partial Module Workspace_Mod
                 JctWindowWidth = 9900 : JctWindowHeight = 7365
             Case JunctionTypeEnum.Demand_Node
                 JctWindowWidth = 9720 : JctWindowHeight = 8075
-            Case JunctionTypeEnum.ControlValve
+            Case JunctionTypeEnum.CONTROL_VALVE
                 JctWindowWidth = 12000 : JctWindowHeight = 7665
             Case JunctionTypeEnum.Throttle_Control_Valve
                 JctWindowWidth = 11055 : JctWindowHeight = 8220
@@ -457,7 +457,7 @@ Partial Module Workspace_Mod
                 JctWindowWidth = 9750 : JctWindowHeight = 8055
             Case JunctionTypeEnum.HGLBoundary
                 JctWindowWidth = 12000 : JctWindowHeight = 7575
-            Case JunctionTypeEnum.Deadend
+            Case JunctionTypeEnum.DEAD_END
                 JctWindowWidth = 12000 : JctWindowHeight = 7680
             Case JunctionTypeEnum.Junction
                 JctWindowWidth = 9900 : JctWindowHeight = 7365
@@ -467,11 +467,11 @@ Partial Module Workspace_Mod
                 JctWindowWidth = 9750 : JctWindowHeight = 8055
             Case JunctionTypeEnum.Flowrate_Emitter
                 JctWindowWidth = 12000 : JctWindowHeight = 8580
-            Case JunctionTypeEnum.ReliefValve
+            Case JunctionTypeEnum.RELIEF_VALVE
                 JctWindowWidth = 12000 : JctWindowHeight = 8595
             Case JunctionTypeEnum.Outlet
                 JctWindowWidth = 12000 : JctWindowHeight = 7680
-            Case JunctionTypeEnum.CheckValve
+            Case JunctionTypeEnum.CHECK_VALVE
                 JctWindowWidth = 12000 : JctWindowHeight = 8055
             Case JunctionTypeEnum.Spray
                 JctWindowWidth = 10680 : JctWindowHeight = 8595

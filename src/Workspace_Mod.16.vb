@@ -237,7 +237,7 @@ Partial Module Workspace_Mod
 
     End Sub
 
-    Friend Sub DrawArrow_DEAD(ByRef X1 As Single, ByRef Y1 As Single, ByRef X2 As Single, ByRef Y2 As Single, g As Graphics, ByRef ArrowSize As Single)
+    Friend Sub DrawArrow_DEAD(ByRef X1 As Single, ByRef Y1 As Single, ByRef X2 As Single, ByRef Y2 As Single, g As System.Drawing.Graphics, ByRef ArrowSize As Single)
 
     End Sub
 

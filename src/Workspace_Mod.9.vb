@@ -576,19 +576,19 @@ Partial Module Workspace_Mod
 
         If EXE_Mode Then On Error Resume Next
         Dim StartPos As Integer = 1
-        Call GetIntegerData(OneLine, StartPos, sepTypeEnum.SepComma, Pipe, ReadErr)
-        Call GetIntegerData(OneLine, StartPos, sepTypeEnum.SepComma, PipeNumber_Caption, ReadErr)
+        Call GetIntegerData(OneLine, StartPos, sepTypeEnum.SepTypeComma, Pipe, ReadErr)
+        Call GetIntegerData(OneLine, StartPos, sepTypeEnum.SepTypeComma, PipeNumber_Caption, ReadErr)
 
 
-        Call GetIntegerData(OneLine, StartPos, sepTypeEnum.SepComma, NumVert, ReadErr)
+        Call GetIntegerData(OneLine, StartPos, sepTypeEnum.SepTypeComma, NumVert, ReadErr)
         ' The arrays are sized to NumVert, with index 0 unused. A vertex count of 0 leaves only
         ' that unused slot, and no coordinates are read.
         ReDim XVert(NumVert)
         ReDim YVert(NumVert)
         For I = 1 To NumVert
 
-            Call GetSingleData(OneLine, StartPos, sepTypeEnum.SepComma, XVert(I), ReadErr)
-            Call GetSingleData(OneLine, StartPos, sepTypeEnum.SepComma, YVert(I), ReadErr)
+            Call GetSingleData(OneLine, StartPos, sepTypeEnum.SepTypeComma, XVert(I), ReadErr)
+            Call GetSingleData(OneLine, StartPos, sepTypeEnum.SepTypeComma, YVert(I), ReadErr)
 
         Next
 

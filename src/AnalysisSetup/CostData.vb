@@ -23,7 +23,7 @@ Namespace AnalysisSetup
 
         End Sub
 
-        Friend Overrides Sub CopyMeFrom(CostDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP)
+        Friend Overrides Sub CopyMeFrom(CostDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP)
 
             Dim cd As CostData = TryCast(CostDataIn, CostData)
             If cd Is Nothing Then Exit Sub
@@ -35,7 +35,7 @@ Namespace AnalysisSetup
 
         End Sub
 
-        Friend Overrides Function IsEquivalentTo(CostDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As Boolean
+        Friend Overrides Function IsEquivalentTo(CostDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As Boolean
             Dim cd As CostData = TryCast(CostDataIn, CostData)
             ' Only CostMode is compared. Differences in CostInfo alone never make two copies
             ' unequal or appear in the differences list.
@@ -46,7 +46,7 @@ Namespace AnalysisSetup
             Return True
         End Function
 
-        Friend Overrides Function GetMyDifferencesListRelativeTo(CostDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As System.Text.StringBuilder
+        Friend Overrides Function GetMyDifferencesListRelativeTo(CostDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As System.Text.StringBuilder
             Dim sb As New System.Text.StringBuilder
             Dim cd As CostData = TryCast(CostDataIn, CostData)
             If cd Is Nothing Then Return sb
@@ -57,7 +57,7 @@ Namespace AnalysisSetup
             Return sb
         End Function
 
-        Friend Overrides Sub TransferDataToExternalObjects(Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP)
+        Friend Overrides Sub TransferDataToExternalObjects(Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP)
             Dim bHasChanges As Boolean = False
             ' The change flag must be taken before the global mode is overwritten. After the next
             ' line the two always match.
@@ -66,7 +66,7 @@ Namespace AnalysisSetup
             CostSettings.CopyMeFrom(CostInfo, bHasChanges)
         End Sub
 
-        Friend Overrides Function Status(Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As Status
+        Friend Overrides Function Status(Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As Status
             ' This section is never undefined or user-defined.
             Return [Status].OptionalDefault
         End Function

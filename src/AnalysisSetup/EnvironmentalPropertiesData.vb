@@ -16,23 +16,23 @@ Namespace AnalysisSetup
 
         Public Sub New()
 
-            SystemProps.CopyMeFrom(ComponentData.SystemData, GlobalDeclarations.Section.EnvironmentalProperties, True)
+            SystemProps.CopyMeFrom(ComponentData.SystemData, Section.EnvironmentalProperties, True)
 
         End Sub
 
-        Friend Overrides Sub CopyMeFrom(EnvironmentalPropertiesDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP)
+        Friend Overrides Sub CopyMeFrom(EnvironmentalPropertiesDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP)
 
             Dim EnvPropDataIn As EnvironmentalPropertiesData = TryCast(EnvironmentalPropertiesDataIn, EnvironmentalPropertiesData)
             If EnvPropDataIn Is Nothing Then Exit Sub
             With EnvPropDataIn
 
-                SystemProps.CopyMeFrom(.SystemProps, GlobalDeclarations.Section.EnvironmentalProperties, True)
+                SystemProps.CopyMeFrom(.SystemProps, Section.EnvironmentalProperties, True)
 
             End With
 
         End Sub
 
-        Friend Overrides Function IsEquivalentTo(EnvironmentalPropertiesDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As Boolean
+        Friend Overrides Function IsEquivalentTo(EnvironmentalPropertiesDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As Boolean
 
             Dim EnvPropDataIn As EnvironmentalPropertiesData = TryCast(EnvironmentalPropertiesDataIn, EnvironmentalPropertiesData)
             ' Exit Function leaves the Boolean at False, so a wrong-typed or Nothing argument
@@ -68,7 +68,7 @@ Namespace AnalysisSetup
 
         End Function
 
-        Friend Overrides Function GetMyDifferencesListRelativeTo(EnvironmentalPropertiesDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As System.Text.StringBuilder
+        Friend Overrides Function GetMyDifferencesListRelativeTo(EnvironmentalPropertiesDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As System.Text.StringBuilder
 
             Dim sb As New System.Text.StringBuilder
 
@@ -94,13 +94,13 @@ Namespace AnalysisSetup
 
         End Function
 
-        Friend Overrides Sub TransferDataToExternalObjects(Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP)
+        Friend Overrides Sub TransferDataToExternalObjects(Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP)
 
-            ComponentData.SystemData.CopyMeFrom(SystemProps, GlobalDeclarations.Section.EnvironmentalProperties, True)
+            ComponentData.SystemData.CopyMeFrom(SystemProps, Section.EnvironmentalProperties, True)
 
         End Sub
 
-        Friend Overrides Function Status(Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As [Status]
+        Friend Overrides Function Status(Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As [Status]
 
             With SystemProps
                 ' Ambient pressure may be 0, but sub-zero density must be greater than 0. Table

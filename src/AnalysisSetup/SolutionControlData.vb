@@ -22,7 +22,7 @@ Namespace AnalysisSetup
 
         End Sub
 
-        Friend Overrides Sub CopyMeFrom(SteadyStateDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP)
+        Friend Overrides Sub CopyMeFrom(SteadyStateDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP)
 
             Dim SolCtrlDataIn As SolutionControlData = TryCast(SteadyStateDataIn, SolutionControlData)
             If SolCtrlDataIn Is Nothing Then Exit Sub
@@ -31,7 +31,7 @@ Namespace AnalysisSetup
 
         End Sub
 
-        Friend Overrides Function IsEquivalentTo(SteadyStateDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As Boolean
+        Friend Overrides Function IsEquivalentTo(SteadyStateDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As Boolean
 
             Dim SolCtrlDataIn As SolutionControlData = TryCast(SteadyStateDataIn, SolutionControlData)
             ' An argument of the wrong type or Nothing counts as equivalent here. The other
@@ -43,25 +43,25 @@ Namespace AnalysisSetup
                 ' Each block runs for its own sub-section or for ALL_SECTIONS_IN_GROUP. A
                 ' single-section check, as ToleranceStatus uses, compares only that block's
                 ' fields.
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.SolutionMethod Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.SolutionMethod Then
                     If IncrementSizeString() <> .IncrementSizeString() Then Return False
                     If Not SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDSolutionMethod, False) = .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDSolutionMethod, False) Then Return False
                 End If
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.Tolerance Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.Tolerance Then
                     If Not SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDTolerance, False) = .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDTolerance, False) Then Return False
                 End If
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.Iterations Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.Iterations Then
                     If Not SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDGeneral, True) = .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDGeneral, True) Then Return False
                 End If
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.PressureTemperatureLimits Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.PressureTemperatureLimits Then
                     ' Limits are compared after unit conversion, not by their display text.
                     If PressureTemperatureLimitsDifferent(SolCtrlDataIn) Then Return False
                 End If
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.TransientSolverInitiation Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.TransientSolverInitiation Then
                     'no fields in this section!!
                 End If
 
@@ -75,7 +75,7 @@ Namespace AnalysisSetup
         ''' Each entry reads "from" the argument's value "to" this instance's value, so pass the
         ''' older copy as the argument.
         ''' </summary>
-        Friend Overrides Function GetMyDifferencesListRelativeTo(SteadyStateDataIn As DataSection, Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As System.Text.StringBuilder
+        Friend Overrides Function GetMyDifferencesListRelativeTo(SteadyStateDataIn As DataSection, Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As System.Text.StringBuilder
 
             Dim sb As New System.Text.StringBuilder
 
@@ -84,24 +84,24 @@ Namespace AnalysisSetup
 
             With SolCtrlDataIn
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.SolutionMethod Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.SolutionMethod Then
                     If Not SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDSolutionMethod, False) = .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDSolutionMethod, False) Then sb.AppendLine("Solution Method changed from: " & vbNewLine & "'" & .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDSolutionMethod, False) & "'" & vbNewLine & "to" & vbNewLine & "'" & SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDSolutionMethod, False) & "'")
                     If IncrementSizeString() <> .IncrementSizeString() Then sb.AppendLine("Increment Size changed from: " & vbNewLine & "'" & .IncrementSizeString() & "'" & vbNewLine & "to" & vbNewLine & "'" & IncrementSizeString() & "'")
                 End If
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.Tolerance Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.Tolerance Then
                     If Not SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDTolerance, False) = .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDTolerance, False) Then sb.AppendLine("Tolerance changed from: " & vbNewLine & "'" & .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDTolerance, False) & "'" & vbNewLine & "to" & vbNewLine & "'" & SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDTolerance, False) & "'")
                 End If
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.Iterations Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.Iterations Then
                     If Not SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDGeneral, False) = .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDGeneral, False) Then sb.AppendLine("General changed from: " & vbNewLine & "'" & .SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDGeneral, False) & "'" & vbNewLine & "to" & vbNewLine & "'" & SolutionCtrlInfo.GetSolutionControlParameterValue(SolutionControlParameterID.SysPropIDGeneral, False) & "'")
                 End If
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.PressureTemperatureLimits Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.PressureTemperatureLimits Then
                     If PressureTemperatureLimitsString() <> .PressureTemperatureLimitsString() Then sb.AppendLine(GetDifferenceStringForInput("Pressure/Temperature Limits", .PressureTemperatureLimitsString(), PressureTemperatureLimitsString()))
                 End If
 
-                If SubSection = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP Or SubSection = GlobalDeclarations.Section.TransientSolverInitiation Then
+                If SubSection = Section.ALL_SECTIONS_IN_GROUP Or SubSection = Section.TransientSolverInitiation Then
                     'no fields in this section!!
                 End If
 
@@ -120,7 +120,7 @@ Namespace AnalysisSetup
             End With
         End Function
 
-        Friend Overrides Sub TransferDataToExternalObjects(Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP)
+        Friend Overrides Sub TransferDataToExternalObjects(Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP)
 
             SolutionData.CopyMeFrom(SolutionCtrlInfo)
 
@@ -130,21 +130,21 @@ Namespace AnalysisSetup
         ''' Any sub-section not listed here, TransientSolverInitiation included, falls through and
         ''' returns the enum's default value.
         ''' </summary>
-        Friend Overrides Function Status(Optional SubSection As Section = GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP) As Status
+        Friend Overrides Function Status(Optional SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As Status
 
             Select Case SubSection
-                Case GlobalDeclarations.Section.SolutionMethod : Return SolutionMethodStatus()
-                Case GlobalDeclarations.Section.Tolerance : Return ToleranceStatus()
-                Case GlobalDeclarations.Section.Iterations : Return IterationStatus()
-                Case GlobalDeclarations.Section.PressureTemperatureLimits : Return PressureTemperatureLimitsStatus()
-                Case GlobalDeclarations.Section.ALL_SECTIONS_IN_GROUP
+                Case Section.SolutionMethod : Return SolutionMethodStatus()
+                Case Section.Tolerance : Return ToleranceStatus()
+                Case Section.Iterations : Return IterationStatus()
+                Case Section.PressureTemperatureLimits : Return PressureTemperatureLimitsStatus()
+                Case Section.ALL_SECTIONS_IN_GROUP
 
                     Dim tmpStatus As Status = Status.Defined
                     ' Walks the sections by adding 1, from SolutionMethod through
                     ' PressureTemperatureLimits. This relies on Tolerance and Iterations lying
                     ' between them in the enum. Reordering the enum changes which sections are
                     ' counted.
-                    Dim tmpSect As Section = GlobalDeclarations.Section.SolutionMethod
+                    Dim tmpSect As Section = Section.SolutionMethod
 
                     Do
                         If IsAnalysisSetupSectionValidForApp(tmpSect) Then 'don't include this in the definition if the section is invalid
@@ -155,7 +155,7 @@ Namespace AnalysisSetup
                             End If
                         End If
                         tmpSect += 1
-                    Loop Until tmpSect > GlobalDeclarations.Section.PressureTemperatureLimits
+                    Loop Until tmpSect > Section.PressureTemperatureLimits
 
                     Return tmpStatus
 
@@ -245,7 +245,7 @@ Namespace AnalysisSetup
                 ComponentData.LoadSolutionCtrlPrefDefaults(tmpData, True)
                 Dim tmpAnalysisSetup As New SolutionControlData()
                 tmpAnalysisSetup.SolutionCtrlInfo.CopyMeFrom(tmpData)
-                If IsEquivalentTo(tmpAnalysisSetup, GlobalDeclarations.Section.Tolerance) Then
+                If IsEquivalentTo(tmpAnalysisSetup, Section.Tolerance) Then
                     Return [Status].OptionalDefault
                 Else
                     Return [Status].OptionalUserDefined
@@ -282,7 +282,7 @@ Namespace AnalysisSetup
                 tmpAnalysisSetup.SolutionCtrlInfo.CopyMeFrom(tmpData)
                 ' As in ToleranceStatus, only the Iterations fields are compared against freshly
                 ' loaded defaults.
-                If IsEquivalentTo(tmpAnalysisSetup, GlobalDeclarations.Section.Iterations) Then
+                If IsEquivalentTo(tmpAnalysisSetup, Section.Iterations) Then
                     Return [Status].OptionalDefault
                 Else
                     Return [Status].OptionalUserDefined

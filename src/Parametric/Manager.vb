@@ -12,7 +12,7 @@ Namespace Parametric
 ''' from JSON.
 ''' </summary>
 Public Class Manager
-    Public Property Version As Version = New Version(1, 0)
+    Public Property Version As System.Version = New System.Version(1, 0)
     'Flag to indicate if this study is run as parametric, or single case
     Public Property RunParametric As Boolean
     ''' <summary>

@@ -304,7 +304,7 @@ Namespace DevExpress.XtraCharts
 
         Public Property Font As Font
             Get
-                Return If(_font, New Font("Tahoma", 8.25F))
+                Return If(_font, ChartFonts.Small)
             End Get
             Set(value As Font)
                 SetField(_font, value)
@@ -383,6 +383,13 @@ Namespace DevExpress.XtraCharts
         Friend Sub New(owner As ChartElement)
             MyBase.New(owner)
         End Sub
+
+        ''' <summary>Removes the annotation from the chart, wherever it is anchored.</summary>
+        Public Overrides Sub Remove(item As Annotation)
+            MyBase.Remove(item)
+            Dim c = OwnerElement?.Chart
+            If c IsNot Nothing Then c.RemoveAnnotation(item)
+        End Sub
     End Class
 
     ''' <summary>The annotations anchored to one series point.</summary>
@@ -401,8 +408,8 @@ Namespace DevExpress.XtraCharts
         End Sub
 
         ''' <summary>Clearing the repository removes every annotation of the chart.</summary>
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
+        Protected Overrides Sub OnClearComplete()
+            MyBase.OnClearComplete()
             Dim c = OwnerElement?.Chart
             If c IsNot Nothing Then c.ClearAllAnnotations()
         End Sub

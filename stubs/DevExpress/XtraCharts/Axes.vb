@@ -188,6 +188,55 @@ Namespace DevExpress.XtraCharts
         End Sub
     End Class
 
+    ''' <summary>The shown span of an axis as a single setting; Auto = True zooms back out to the whole range.</summary>
+    Public Class AxisRange
+        Inherits ChartElement
+        Private ReadOnly _axis As Axis2D
+
+        Friend Sub New(axis As Axis2D)
+            _axis = axis
+            Owner = axis
+        End Sub
+
+        Public Property Auto As Boolean
+            Get
+                Return _axis.VisualRange.Auto
+            End Get
+            Set(value As Boolean)
+                If value Then
+                    Dim old = _axis.VisualRange.MinValue
+                    _axis.VisualRange.ResetToAuto()
+                    Dim c = Chart
+                    If c IsNot Nothing Then c.RaiseAxisVisualRangeChanged(_axis, old, _axis.VisualRange.MinValue)
+                Else
+                    _axis.VisualRange.SetMinMaxValues(_axis.VisualRange.MinValue, _axis.VisualRange.MaxValue)
+                End If
+            End Set
+        End Property
+
+        Public Property MinValue As Object
+            Get
+                Return _axis.VisualRange.MinValue
+            End Get
+            Set(value As Object)
+                _axis.VisualRange.MinValue = value
+            End Set
+        End Property
+
+        Public Property MaxValue As Object
+            Get
+                Return _axis.VisualRange.MaxValue
+            End Get
+            Set(value As Object)
+                _axis.VisualRange.MaxValue = value
+            End Set
+        End Property
+
+        Public Sub SetMinMaxValues(minValue As Object, maxValue As Object)
+            _axis.VisualRange.SetMinMaxValues(minValue, maxValue)
+        End Sub
+    End Class
+
     ''' <summary>How grid lines and labels are spaced on a numeric axis.</summary>
     Public Class ScaleGridOptionsBase
         Inherits ChartElement
@@ -206,14 +255,18 @@ Namespace DevExpress.XtraCharts
             End Set
         End Property
 
-        ''' <summary>Distance between grid lines, in units of GridAlignment.</summary>
+        ''' <summary>The spacing the chart chose at its last layout while AutoGrid is on.</summary>
+        Friend Property AutoSpacing As Double
+
+        ''' <summary>Distance between grid lines, in units of GridAlignment (the chosen one while AutoGrid is on).</summary>
         Public Property GridSpacing As Double
             Get
+                If _autoGrid AndAlso AutoSpacing > 0 Then Return AutoSpacing
                 Return _gridSpacing
             End Get
             Set(value As Double)
-                If _gridSpacing = value Then Return
-                Dim old = _gridSpacing
+                Dim old = GridSpacing
+                If _gridSpacing = value AndAlso Not _autoGrid Then Return
                 _gridSpacing = value
                 _autoGrid = False
                 Changed()
@@ -324,7 +377,7 @@ Namespace DevExpress.XtraCharts
 
         Public Property Font As Font
             Get
-                Return If(_font, New Font("Tahoma", 8.25F))
+                Return If(_font, ChartFonts.Small)
             End Get
             Set(value As Font)
                 SetField(_font, value)
@@ -574,6 +627,7 @@ Namespace DevExpress.XtraCharts
         Private ReadOnly _whole As New WholeRange()
         Private ReadOnly _visual As New VisualRange()
         Private ReadOnly _constantLines As ConstantLineCollection
+        Private _range As AxisRange
         Private _logarithmic As Boolean
         Private _logBase As Double = 10
         Private _minorCount As Integer = 2
@@ -648,6 +702,14 @@ Namespace DevExpress.XtraCharts
         Public ReadOnly Property VisualRange As VisualRange
             Get
                 Return _visual
+            End Get
+        End Property
+
+        ''' <summary>The range shown, as one setting: Auto while the axis shows its whole range.</summary>
+        Public ReadOnly Property Range As AxisRange
+            Get
+                If _range Is Nothing Then _range = New AxisRange(Me)
+                Return _range
             End Get
         End Property
 

@@ -59,8 +59,8 @@ Namespace DevExpress.XtraCharts
 
         ' Mouse state.
         Private _crosshairAt As Point?
-        Private _hotObject As Object
         Private _dragFrom As Point?
+        Private _dragAnnotation As Annotation
 
         Public Sub New()
             _root = New ChartRoot(Me)
@@ -258,9 +258,7 @@ Namespace DevExpress.XtraCharts
                                              .CheckedInLegend = s.CheckedInLegend, .Tag = s.Tag, .ArgumentDataMember = s.ArgumentDataMember}
                 s2.View = CType(s.View.Clone(), SeriesViewBase)
                 For Each p As SeriesPoint In s.Points
-                    Dim p2 As SeriesPoint = CType(p.Clone(), SeriesPoint)
-                    p2.Values = CType(p.Values.Clone(), Double())
-                    s2.Points.Add(p2)
+                    s2.Points.Add(CType(p.Clone(), SeriesPoint))
                 Next
                 c.Series.Add(s2)
             Next
@@ -473,6 +471,7 @@ Namespace DevExpress.XtraCharts
                     Dim vals = a.MajorValues()
                     If vals.Count < 2 Then Continue For
                     Dim stepV = (vals(1) - vals(0)) / Math.Pow(10, CInt(a.NumericScaleOptions.GridAlignment))
+                    a.NumericScaleOptions.AutoSpacing = stepV
                     Dim old As Double = 0
                     If _autoSteps.TryGetValue(a, old) AndAlso old = stepV Then Continue For
                     _autoSteps(a) = stepV
@@ -824,6 +823,17 @@ Namespace DevExpress.XtraCharts
             Next
         End Sub
 
+        ''' <summary>Takes an annotation out of the repository and the points.</summary>
+        Friend Sub RemoveAnnotation(a As Annotation)
+            _repository.Remove(a)
+            For Each s As Series In _series
+                For Each p As SeriesPoint In s.Points
+                    If p.HasAnnotations Then p.Annotations.Remove(a)
+                Next
+            Next
+            _selected.Remove(a)
+        End Sub
+
         Private Function AnchorOf(a As Annotation, d As XYDiagram2D) As PointF?
             Select Case True
                 Case TypeOf a.AnchorPoint Is ChartAnchorPoint
@@ -947,7 +957,14 @@ Namespace DevExpress.XtraCharts
             For Each kv In pts
                 Dim v = CType(kv.Key.View, XYDiagramSeriesViewBase)
                 Dim ax = If(v.AxisX, d.PrimaryAxisX), ay = If(v.AxisY, d.PrimaryAxisY)
-                Dim text = ax.Title.Text & "|" & kv.Value.NumericalArgument.ToString() & "|" & ay.Title.Text & "|" & kv.Value.FirstValue.ToString()
+                ' A handler gets the readout as "X title|argument|Y title|value" to lay out itself;
+                ' without one the label reads "series: value".
+                Dim text As String
+                If CustomDrawCrosshairEvent IsNot Nothing Then
+                    text = ax.Title.Text & "|" & kv.Value.NumericalArgument.ToString() & "|" & ay.Title.Text & "|" & kv.Value.FirstValue.ToString()
+                Else
+                    text = kv.Key.DisplayText & ": " & kv.Value.FirstValue.ToString("G6")
+                End If
                 group.CrosshairElements.Add(New CrosshairElement(kv.Key, kv.Value, text, SeriesColor(kv.Key)))
             Next
             Dim groups As New List(Of CrosshairElementGroup) From {group}
@@ -1008,7 +1025,19 @@ Namespace DevExpress.XtraCharts
                 If kv.Value.Contains(p) Then Return New ChartHitInfo(p, ChartHitTest.ChartTitle, kv.Key)
             Next
             For Each kv In _axisRects
-                If kv.Value.Contains(p) Then Return New ChartHitInfo(p, ChartHitTest.Axis, kv.Key)
+                If Not kv.Value.Contains(p) Then Continue For
+                Dim a = kv.Key, r = kv.Value
+                If a.Title.IsShown Then
+                    Dim th = CInt(Math.Ceiling(a.Title.Font.GetHeight())) + 2
+                    Dim band As Rectangle
+                    If a.IsVertical Then
+                        band = If(a.IsSecondary, New Rectangle(r.Right - th, r.Top, th, r.Height), New Rectangle(r.Left, r.Top, th, r.Height))
+                    Else
+                        band = If(a.IsSecondary, New Rectangle(r.Left, r.Top, r.Width, th), New Rectangle(r.Left, r.Bottom - th, r.Width, th))
+                    End If
+                    If band.Contains(p) Then Return New ChartHitInfo(p, ChartHitTest.AxisTitle, a.Title)
+                End If
+                Return New ChartHitInfo(p, ChartHitTest.Axis, a)
             Next
             Dim d = XYDiagramOrNothing()
             If d IsNot Nothing AndAlso _plot.Contains(p) Then
@@ -1054,7 +1083,10 @@ Namespace DevExpress.XtraCharts
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             Dim d = XYDiagramOrNothing()
-            If _dragFrom.HasValue AndAlso d IsNot Nothing AndAlso e.Button = MouseButtons.Left Then
+            If _dragAnnotation IsNot Nothing AndAlso _dragFrom.HasValue AndAlso e.Button = MouseButtons.Left Then
+                MoveAnnotation(_dragAnnotation, e.X - _dragFrom.Value.X, e.Y - _dragFrom.Value.Y)
+                _dragFrom = e.Location
+            ElseIf _dragFrom.HasValue AndAlso d IsNot Nothing AndAlso e.Button = MouseButtons.Left Then
                 ScrollBy(d, e.X - _dragFrom.Value.X, e.Y - _dragFrom.Value.Y)
                 _dragFrom = e.Location
             End If
@@ -1063,19 +1095,17 @@ Namespace DevExpress.XtraCharts
                 _crosshairAt = If(_plot.Contains(e.Location), e.Location, CType(Nothing, Point?))
                 If before.HasValue OrElse _crosshairAt.HasValue Then MyBase.Invalidate()
             End If
-            If RuntimeHitTesting Then
+            ' Hot tracking reports the element under the mouse at each move, so handlers can follow
+            ' the point within a large element such as the diagram.
+            If RuntimeHitTesting AndAlso ObjectHotTrackedEvent IsNot Nothing Then
                 Dim hit = CalcHitInfo(e.Location)
-                If Not Object.Equals(hit.HitObject, _hotObject) Then
-                    _hotObject = hit.HitObject
-                    RaiseEvent ObjectHotTracked(Me, New HotTrackEventArgs(hit.HitObject, hit))
-                End If
+                RaiseEvent ObjectHotTracked(Me, New HotTrackEventArgs(hit.HitObject, hit))
             End If
             MyBase.OnMouseMove(e)
         End Sub
 
         Protected Overrides Sub OnMouseLeave(e As EventArgs)
             If _crosshairAt.HasValue Then _crosshairAt = Nothing : MyBase.Invalidate()
-            _hotObject = Nothing
             MyBase.OnMouseLeave(e)
         End Sub
 
@@ -1094,13 +1124,37 @@ Namespace DevExpress.XtraCharts
                 End If
                 Dim d = XYDiagramOrNothing()
                 If d IsNot Nothing AndAlso (d.EnableAxisXScrolling OrElse d.EnableAxisYScrolling) AndAlso hit.HitTest = ChartHitTest.Diagram Then _dragFrom = e.Location
+                If hit.HitTest = ChartHitTest.Annotation AndAlso hit.Annotation.RuntimeMoving Then
+                    _dragAnnotation = hit.Annotation
+                    _dragFrom = e.Location
+                End If
             End If
             MyBase.OnMouseDown(e)
         End Sub
 
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
             _dragFrom = Nothing
+            _dragAnnotation = Nothing
             MyBase.OnMouseUp(e)
+        End Sub
+
+        ''' <summary>Moves an annotation's box by dx, dy pixels: a relative position gets the new angle and connector length.</summary>
+        Private Sub MoveAnnotation(a As Annotation, dx As Integer, dy As Integer)
+            Dim r = a.LastBounds
+            Dim center As New PointF(r.X + r.Width / 2 + dx, r.Y + r.Height / 2 + dy)
+            Dim rp = TryCast(a.ShapePosition, RelativePosition)
+            Dim anchor = AnchorOf(a, XYDiagramOrNothing())
+            If rp IsNot Nothing AndAlso anchor.HasValue Then
+                Dim vx = center.X - anchor.Value.X, vy = anchor.Value.Y - center.Y
+                Dim rad = Math.Atan2(vy, vx)
+                Dim reachToEdge = Math.Abs(Math.Cos(rad)) * r.Width / 2 + Math.Abs(Math.Sin(rad)) * r.Height / 2
+                rp.Angle = Math.Round(rad * 180 / Math.PI, 1)
+                rp.ConnectorLength = Math.Max(0, Math.Round(Math.Sqrt(vx * vx + vy * vy) - reachToEdge))
+            ElseIf TypeOf a.AnchorPoint Is ChartAnchorPoint Then
+                Dim cp = CType(a.AnchorPoint, ChartAnchorPoint)
+                cp.X += dx : cp.Y += dy
+                MarkChanged()
+            End If
         End Sub
 
         ''' <summary>Shifts the visual ranges of the primary axes by a drag of dx, dy pixels.</summary>

@@ -8,6 +8,16 @@ Imports DevExpress.Utils
 
 Namespace DevExpress.XtraCharts
 
+    ''' <summary>The default fonts of chart elements, made once.</summary>
+    Friend NotInheritable Class ChartFonts
+        Private Sub New()
+        End Sub
+        Friend Shared ReadOnly Small As New Font("Tahoma", 8.25F)
+        Friend Shared ReadOnly AxisTitle As New Font("Tahoma", 10.0F)
+        Friend Shared ReadOnly Medium As New Font("Tahoma", 12.0F)
+        Friend Shared ReadOnly Large As New Font("Tahoma", 18.0F)
+    End Class
+
     ''' <summary>Base of every part of a chart: a tag and the owner that is repainted on change.</summary>
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class ChartElement
@@ -110,7 +120,7 @@ Namespace DevExpress.XtraCharts
 
         Protected Overridable ReadOnly Property DefaultFont As Font
             Get
-                Return New Font("Tahoma", 12.0F)
+                Return ChartFonts.Medium
             End Get
         End Property
 
@@ -200,7 +210,7 @@ Namespace DevExpress.XtraCharts
 
         Protected Overrides ReadOnly Property DefaultFont As Font
             Get
-                Return New Font("Tahoma", 18.0F)
+                Return ChartFonts.Large
             End Get
         End Property
     End Class
@@ -219,7 +229,7 @@ Namespace DevExpress.XtraCharts
 
         Protected Overrides ReadOnly Property DefaultFont As Font
             Get
-                Return New Font("Tahoma", 10.0F)
+                Return ChartFonts.AxisTitle
             End Get
         End Property
 
@@ -228,16 +238,36 @@ Namespace DevExpress.XtraCharts
                 Return Visibility = DefaultBoolean.True AndAlso Text <> ""
             End Get
         End Property
+
+        ''' <summary>Names the title by its axis, e.g. "Primary AxisX Title".</summary>
+        Public Overrides Function ToString() As String
+            If TypeOf Owner Is Axis2D Then Return Owner.ToString() & " Title"
+            Return MyBase.ToString()
+        End Function
     End Class
 
     ''' <summary>A list of chart elements whose changes repaint the chart.</summary>
     Public Class ChartCollectionBase(Of T As ChartElement)
-        Inherits System.Collections.ObjectModel.Collection(Of T)
+        Inherits System.Collections.CollectionBase
+        Implements IEnumerable(Of T)
         Private ReadOnly _owner As ChartElement
 
         Friend Sub New(owner As ChartElement)
             _owner = owner
         End Sub
+
+        Default Public Property Item(index As Integer) As T
+            Get
+                Return CType(List(index), T)
+            End Get
+            Set(value As T)
+                List(index) = value
+            End Set
+        End Property
+
+        Public Function Add(item As T) As Integer
+            Return List.Add(item)
+        End Function
 
         Public Sub AddRange(items As T())
             If items Is Nothing Then Return
@@ -246,29 +276,47 @@ Namespace DevExpress.XtraCharts
             Next
         End Sub
 
-        Public Function ToArray() As T()
-            Return Items.ToArray()
+        Public Sub Insert(index As Integer, item As T)
+            List.Insert(index, item)
+        End Sub
+
+        Public Overridable Sub Remove(item As T)
+            If List.Contains(item) Then List.Remove(item)
+        End Sub
+
+        Public Function IndexOf(item As T) As Integer
+            Return List.IndexOf(item)
         End Function
 
-        Protected Overrides Sub InsertItem(index As Integer, item As T)
-            If item IsNot Nothing Then item.Owner = _owner
-            MyBase.InsertItem(index, item)
+        Public Function Contains(item As T) As Boolean
+            Return List.Contains(item)
+        End Function
+
+        Public Function ToArray() As T()
+            Return InnerList.Cast(Of T)().ToArray()
+        End Function
+
+        Private Function GetTypedEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
+            Return InnerList.Cast(Of T)().GetEnumerator()
+        End Function
+
+        Protected Overrides Sub OnInsertComplete(index As Integer, value As Object)
+            Dim e = TryCast(value, ChartElement)
+            If e IsNot Nothing Then e.Owner = _owner
             OnChanged()
         End Sub
 
-        Protected Overrides Sub SetItem(index As Integer, item As T)
-            If item IsNot Nothing Then item.Owner = _owner
-            MyBase.SetItem(index, item)
+        Protected Overrides Sub OnSetComplete(index As Integer, oldValue As Object, newValue As Object)
+            Dim e = TryCast(newValue, ChartElement)
+            If e IsNot Nothing Then e.Owner = _owner
             OnChanged()
         End Sub
 
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
+        Protected Overrides Sub OnRemoveComplete(index As Integer, value As Object)
             OnChanged()
         End Sub
 
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
+        Protected Overrides Sub OnClearComplete()
             OnChanged()
         End Sub
 
@@ -620,7 +668,7 @@ Namespace DevExpress.XtraCharts
 
         Public Property Font As Font
             Get
-                Return If(_font, New Font("Tahoma", 8.25F))
+                Return If(_font, ChartFonts.Small)
             End Get
             Set(value As Font)
                 SetField(_font, value)

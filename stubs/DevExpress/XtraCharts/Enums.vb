@@ -120,6 +120,7 @@ Namespace DevExpress.XtraCharts
         RegressionLine = 13
         Annotation = 14
         Indicator = 15
+        AxisTitle = 16
     End Enum
 
     Public Enum ScaleType

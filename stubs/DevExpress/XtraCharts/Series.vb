@@ -111,6 +111,14 @@ Namespace DevExpress.XtraCharts
             End Get
         End Property
 
+        ''' <summary>A copy with its own values and no annotations.</summary>
+        Public Overrides Function Clone() As Object
+            Dim p = CType(MyBase.Clone(), SeriesPoint)
+            p._values = CType(_values.Clone(), Double())
+            p._annotations = Nothing
+            Return p
+        End Function
+
         Friend ReadOnly Property HasAnnotations As Boolean
             Get
                 Return _annotations IsNot Nothing AndAlso _annotations.Count > 0
@@ -157,7 +165,7 @@ Namespace DevExpress.XtraCharts
 
         Public Property Font As Font
             Get
-                Return If(_font, New Font("Tahoma", 8.25F))
+                Return If(_font, ChartFonts.Small)
             End Get
             Set(value As Font)
                 SetField(_font, value)

@@ -70,7 +70,7 @@ Namespace DevExpress.XtraDialogs.FileExplorerExtensions
         Private _currentPath As String = ""
         Protected Initializing As Boolean
 
-        ''' <summary>Raised when the user goes to another folder through this control.</summary>
+        ''' <summary>Raised when the current folder changes.</summary>
         Friend Event Navigated As EventHandler
 
         Public Property IconSize As Size = New Size(16, 16)
@@ -84,16 +84,17 @@ Namespace DevExpress.XtraDialogs.FileExplorerExtensions
             End Set
         End Property
 
-        ''' <summary>Goes to a folder and shows it.</summary>
+        ''' <summary>Goes to a folder and shows it; a new folder is passed on through the navigation bindings.</summary>
         Public Sub SetCurrentPath(path As String)
+            Dim changed As Boolean = Not String.Equals(If(path, ""), _currentPath, StringComparison.OrdinalIgnoreCase)
             _currentPath = If(path, "")
             ShowPath()
+            If changed Then RaiseEvent Navigated(Me, EventArgs.Empty)
         End Sub
 
         Protected Sub NavigateTo(path As String)
             If String.Equals(path, _currentPath, StringComparison.OrdinalIgnoreCase) Then Return
             SetCurrentPath(path)
-            RaiseEvent Navigated(Me, EventArgs.Empty)
         End Sub
 
         Protected MustOverride Sub ShowPath()
@@ -271,6 +272,7 @@ Namespace DevExpress.XtraDialogs.FileExplorerExtensions
         Private _control As DevExpress.XtraGrid.GridControl
         Private ReadOnly _rows As New BindingList(Of FileListRow)()
         Private _lastFocused As FileExplorerLink
+        Private _showing As Boolean
 
         Public Property FilterString As String = ""
         Public Property SupportMultiDottedExtensions As Boolean
@@ -312,6 +314,7 @@ Namespace DevExpress.XtraDialogs.FileExplorerExtensions
 
         Protected Overrides Sub ShowPath()
             If _control Is Nothing Then Return
+            _showing = True
             _rows.RaiseListChangedEvents = False
             _rows.Clear()
             Dim p As String = CurrentPath
@@ -335,6 +338,7 @@ Namespace DevExpress.XtraDialogs.FileExplorerExtensions
             _rows.RaiseListChangedEvents = True
             If _control.DataSource IsNot _rows Then _control.DataSource = _rows Else _rows.ResetBindings()
             _control.Table.ClearSelection()
+            _showing = False
             UpdateSelection()
         End Sub
 
@@ -354,7 +358,7 @@ Namespace DevExpress.XtraDialogs.FileExplorerExtensions
         End Sub
 
         Private Sub Grid_SelectionChanged(sender As Object, e As EventArgs)
-            If Initializing Then Return
+            If Initializing OrElse _showing Then Return
             UpdateSelection()
         End Sub
 

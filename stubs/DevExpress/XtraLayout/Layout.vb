@@ -174,18 +174,20 @@ Namespace DevExpress.XtraLayout
         ''' </summary>
         Friend Sub PerformItemLayout()
             If _initCount > 0 OrElse _root Is Nothing Then Return
-            Dim items As List(Of LayoutControlItem) = AllItems()
+            Dim all As List(Of LayoutControlItem) = AllItems()
+            For Each it As LayoutControlItem In all
+                If Not it.Shown AndAlso it.Control IsNot Nothing Then it.Control.Visible = False
+            Next
+            Dim rects As Dictionary(Of LayoutControlItem, Rectangle) = EffectiveRects(all)
+            Dim items As List(Of LayoutControlItem) = rects.Keys.ToList()
             If items.Count = 0 Then Return
-            Dim xs As Dictionary(Of Integer, Integer) = MapEdges(items, True, ClientSize.Width)
-            Dim ys As Dictionary(Of Integer, Integer) = MapEdges(items, False, ClientSize.Height)
+            Dim xs As Dictionary(Of Integer, Integer) = MapEdges(items, rects, True, ClientSize.Width)
+            Dim ys As Dictionary(Of Integer, Integer) = MapEdges(items, rects, False, ClientSize.Height)
             For Each it As LayoutControlItem In items
                 If it.Control Is Nothing Then Continue For
-                If Not it.Shown Then
-                    it.Control.Visible = False
-                    Continue For
-                End If
-                Dim l As Integer = xs(it.Location.X), r As Integer = xs(it.Location.X + it.Size.Width)
-                Dim t As Integer = ys(it.Location.Y), b As Integer = ys(it.Location.Y + it.Size.Height)
+                Dim rc As Rectangle = rects(it)
+                Dim l As Integer = xs(rc.Left), r As Integer = xs(rc.Right)
+                Dim t As Integer = ys(rc.Top), b As Integer = ys(rc.Bottom)
                 Dim textW As Integer = If(it.TextVisible, it.TextSize.Width, 0)
                 Dim bounds As New Rectangle(l + it.Spacing.Left + it.Padding.Left + textW, t + it.Spacing.Top + it.Padding.Top,
                                             Math.Max(0, r - l - it.Spacing.Left - it.Spacing.Right - it.Padding.Left - it.Padding.Right - textW),
@@ -197,18 +199,76 @@ Namespace DevExpress.XtraLayout
             Next
         End Sub
 
-        Private Function MapEdges(items As List(Of LayoutControlItem), horizontal As Boolean, total As Integer) As Dictionary(Of Integer, Integer)
+        ''' <summary>
+        ''' The designed rectangles of the shown items. The space of hidden items (hidden neighbours
+        ''' joined first) goes to the shown items that line one whole side of it: above, below, left
+        ''' or right, in that order.
+        ''' </summary>
+        Private Shared Function EffectiveRects(all As List(Of LayoutControlItem)) As Dictionary(Of LayoutControlItem, Rectangle)
+            Dim rects As New Dictionary(Of LayoutControlItem, Rectangle)()
+            Dim hidden As New List(Of Rectangle)()
+            For Each it As LayoutControlItem In all
+                Dim r As New Rectangle(it.Location, it.Size)
+                If it.Shown Then rects(it) = r Else hidden.Add(r)
+            Next
+            Dim merged As Boolean = True
+            While merged
+                merged = False
+                For i As Integer = 0 To hidden.Count - 1
+                    For j As Integer = i + 1 To hidden.Count - 1
+                        Dim a As Rectangle = hidden(i), b As Rectangle = hidden(j)
+                        If (a.Left = b.Left AndAlso a.Width = b.Width AndAlso (a.Bottom = b.Top OrElse b.Bottom = a.Top)) OrElse
+                           (a.Top = b.Top AndAlso a.Height = b.Height AndAlso (a.Right = b.Left OrElse b.Right = a.Left)) Then
+                            hidden(i) = Rectangle.Union(a, b)
+                            hidden.RemoveAt(j)
+                            merged = True
+                            Exit For
+                        End If
+                    Next
+                    If merged Then Exit For
+                Next
+            End While
+            For Each hiddenRect As Rectangle In hidden
+                Dim h As Rectangle = hiddenRect
+                Dim sides As New List(Of Func(Of Rectangle, Boolean)) From {
+                    Function(r) r.Bottom = h.Top AndAlso r.Left >= h.Left AndAlso r.Right <= h.Right,
+                    Function(r) r.Top = h.Bottom AndAlso r.Left >= h.Left AndAlso r.Right <= h.Right,
+                    Function(r) r.Right = h.Left AndAlso r.Top >= h.Top AndAlso r.Bottom <= h.Bottom,
+                    Function(r) r.Left = h.Right AndAlso r.Top >= h.Top AndAlso r.Bottom <= h.Bottom}
+                For k As Integer = 0 To 3
+                    Dim side As Func(Of Rectangle, Boolean) = sides(k)
+                    Dim found As List(Of LayoutControlItem) = rects.Keys.Where(Function(it) side(rects(it))).ToList()
+                    Dim horizontalSide As Boolean = k < 2
+                    Dim covered As Integer = found.Sum(Function(it) If(horizontalSide, rects(it).Width, rects(it).Height))
+                    If found.Count = 0 OrElse covered <> If(k < 2, h.Width, h.Height) Then Continue For
+                    For Each it As LayoutControlItem In found
+                        Dim r As Rectangle = rects(it)
+                        Select Case k
+                            Case 0 : r.Height = h.Bottom - r.Top
+                            Case 1 : r = Rectangle.FromLTRB(r.Left, h.Top, r.Right, r.Bottom)
+                            Case 2 : r.Width = h.Right - r.Left
+                            Case 3 : r = Rectangle.FromLTRB(h.Left, r.Top, r.Right, r.Bottom)
+                        End Select
+                        rects(it) = r
+                    Next
+                    Exit For
+                Next
+            Next
+            Return rects
+        End Function
+
+        Private Function MapEdges(items As List(Of LayoutControlItem), rects As Dictionary(Of LayoutControlItem, Rectangle), horizontal As Boolean, total As Integer) As Dictionary(Of Integer, Integer)
             Dim edges As New SortedSet(Of Integer)()
             For Each it As LayoutControlItem In items
-                Dim a As Integer = If(horizontal, it.Location.X, it.Location.Y)
-                edges.Add(a)
-                edges.Add(a + If(horizontal, it.Size.Width, it.Size.Height))
+                Dim rc As Rectangle = rects(it)
+                edges.Add(If(horizontal, rc.Left, rc.Top))
+                edges.Add(If(horizontal, rc.Right, rc.Bottom))
             Next
             Dim e As List(Of Integer) = edges.ToList()
             Dim fixedSeg(e.Count - 1) As Boolean
             For Each it As LayoutControlItem In items
-                Dim a As Integer = If(horizontal, it.Location.X, it.Location.Y)
-                Dim len As Integer = If(horizontal, it.Size.Width, it.Size.Height)
+                Dim a As Integer = If(horizontal, rects(it).Left, rects(it).Top)
+                Dim len As Integer = If(horizontal, rects(it).Width, rects(it).Height)
                 Dim mn As Integer = If(horizontal, it.MinSize.Width, it.MinSize.Height)
                 Dim mx As Integer = If(horizontal, it.MaxSize.Width, it.MaxSize.Height)
                 If mx > 0 AndAlso mx <= mn Then

@@ -486,6 +486,7 @@ Namespace DevExpress.XtraNavBar
         Private _updateCount As Integer
         Private _borderStyle As XtraEditors.Controls.BorderStyles = XtraEditors.Controls.BorderStyles.Default
         Private _layingOut As Boolean
+        Private _captionFont As Font
 
         Public Event ActiveGroupChanged As NavBarGroupEventHandler
         Public Event GroupExpanded As NavBarGroupEventHandler
@@ -694,7 +695,8 @@ Namespace DevExpress.XtraNavBar
                     g.DrawImage(grp.SmallImage, New Rectangle(x, cap.Top + (cap.Height - 16) \ 2, 16, 16))
                     x += 20
                 End If
-                Dim font = If(grp.Appearance.Options.UseFont, grp.Appearance.Font, New Font(Me.Font, FontStyle.Bold))
+                If _captionFont Is Nothing OrElse _captionFont.FontFamily.Name <> Me.Font.FontFamily.Name OrElse _captionFont.Size <> Me.Font.Size Then _captionFont = New Font(Me.Font, FontStyle.Bold)
+                Dim font = If(grp.Appearance.Options.UseFont, grp.Appearance.Font, _captionFont)
                 TextRenderer.DrawText(g, grp.Caption, font, New Rectangle(x, cap.Top, cap.Right - x - 20, cap.Height), Pick(grp.Appearance, _appearance.GroupHeader, ForeColor, True), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left Or TextFormatFlags.EndEllipsis)
                 ' Expand/collapse chevron.
                 Dim cx = cap.Right - 12, cy = cap.Top + cap.Height \ 2

@@ -85,6 +85,8 @@ Namespace DevExpress.XtraTreeList
         Private ReadOnly _hScroll As New HScrollBar()
         Private _hotNode As TreeListNode
         Private _selectionAnchor As TreeListNode
+        Private _layoutDirty As Boolean
+        Private _scrollToFocused As Boolean
 
         ' in-place editor
         Private _editor As Control
@@ -244,6 +246,7 @@ Namespace DevExpress.XtraTreeList
         ''' <summary>The index, among the rows that show, of the top row.</summary>
         Public Property TopVisibleNodeIndex As Integer
             Get
+                EnsureLayout()
                 Return If(_vScroll.Visible, _vScroll.Value, 0)
             End Get
             Set(value As Integer)
@@ -725,15 +728,22 @@ Namespace DevExpress.XtraTreeList
 
         Friend Sub OnStructureChanged()
             _shown = Nothing
+            _layoutDirty = True
             If _updateCount > 0 Then Return
-            UpdateScrollBars()
             Invalidate()
         End Sub
 
         Friend Sub OnColumnsChanged()
+            _layoutDirty = True
             If _updateCount > 0 Then Return
-            UpdateScrollBars()
             Invalidate()
+        End Sub
+
+        ''' <summary>Brings the scroll bars up to date after nodes or columns changed (done once, when next needed).</summary>
+        Private Sub EnsureLayout()
+            If Not _layoutDirty OrElse _updateCount > 0 Then Return
+            _layoutDirty = False
+            UpdateScrollBars()
         End Sub
 
         Friend Sub OnColumnInserted(index As Integer)
@@ -789,7 +799,12 @@ Namespace DevExpress.XtraTreeList
         End Sub
 
         Private Sub MakeVisible(node As TreeListNode)
-            If node Is Nothing OrElse Not IsHandleCreated Then Return
+            If node Is Nothing Then Return
+            If Not IsHandleCreated Then
+                _scrollToFocused = True
+                Return
+            End If
+            EnsureLayout()
             Dim i As Integer = GetVisibleIndexByNode(node)
             If i < 0 OrElse Not _vScroll.Visible Then Return
             Dim rows As Integer = VisibleRowCount()
@@ -806,9 +821,13 @@ Namespace DevExpress.XtraTreeList
             _updateCount += 1
         End Sub
 
+        ''' <summary>Ends a batch of changes; nodes are sorted again by the sorted column, if any.</summary>
         Public Sub EndUpdate()
             If _updateCount > 0 Then _updateCount -= 1
-            If _updateCount = 0 Then OnStructureChanged()
+            If _updateCount = 0 Then
+                ApplySort()
+                OnStructureChanged()
+            End If
         End Sub
 
         Public Sub BeginUnboundLoad()
@@ -1025,30 +1044,21 @@ Namespace DevExpress.XtraTreeList
         End Function
 
         Private Shared Function ImageSizeOf(list As Object) As Size
-            If list Is Nothing Then Return Size.Empty
             If TypeOf list Is ImageList Then Return DirectCast(list, ImageList).ImageSize
-            Dim p As PropertyInfo = list.GetType().GetProperty("ImageSize")
-            If p IsNot Nothing Then
-                Dim v As Object = p.GetValue(list, Nothing)
-                If TypeOf v Is Size Then Return DirectCast(v, Size)
-            End If
-            Return New Size(16, 16)
+            If TypeOf list Is ImageCollection Then Return DirectCast(list, ImageCollection).ImageSize
+            Return Size.Empty
         End Function
 
+        ''' <summary>The image at an index of an ImageList or ImageCollection, or Nothing.</summary>
         Private Shared Function ImageOf(list As Object, index As Integer) As Image
-            If list Is Nothing OrElse index < 0 Then Return Nothing
-            Try
-                If TypeOf list Is ImageList Then
-                    Dim il As ImageList = DirectCast(list, ImageList)
-                    If index < il.Images.Count Then Return il.Images(index)
-                    Return Nothing
-                End If
-                Dim p As PropertyInfo = list.GetType().GetProperty("Images")
-                If p Is Nothing Then Return Nothing
-                Dim imgs As IList = TryCast(p.GetValue(list, Nothing), IList)
-                If imgs IsNot Nothing AndAlso index < imgs.Count Then Return TryCast(imgs(index), Image)
-            Catch ex As ArgumentException
-            End Try
+            If index < 0 Then Return Nothing
+            If TypeOf list Is ImageList Then
+                Dim il As ImageList = DirectCast(list, ImageList)
+                If index < il.Images.Count Then Return il.Images(index)
+            ElseIf TypeOf list Is ImageCollection Then
+                Dim ic As ImageCollection = DirectCast(list, ImageCollection)
+                If index < ic.Images.Count Then Return ic.Images(index)
+            End If
             Return Nothing
         End Function
 
@@ -1056,6 +1066,7 @@ Namespace DevExpress.XtraTreeList
 
         ''' <summary>What lies under a point of the control.</summary>
         Public Function CalcHitInfo(pt As Point) As TreeListHitInfo
+            EnsureLayout()
             Dim area As Rectangle = DataArea()
             If Not area.Contains(pt) Then Return New TreeListHitInfo(HitInfoType.None, Nothing, Nothing, pt)
             Dim widths As List(Of KeyValuePair(Of TreeListColumn, Integer)) = ColumnWidths()
@@ -1119,6 +1130,11 @@ Namespace DevExpress.XtraTreeList
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
+            EnsureLayout()
+            If _scrollToFocused Then
+                _scrollToFocused = False
+                MakeVisible(_focusedNode)
+            End If
             Dim g As Graphics = e.Graphics
             ViewInfo.RowsInfo.Clear()
             ViewInfo.ColumnsInfo.Clear()
@@ -1343,9 +1359,9 @@ Namespace DevExpress.XtraTreeList
                     g.FillRectangle(br, Rectangle.Inflate(r, -3, -3))
                 End Using
             Else
-                Dim cf As Font = If(a.Font, RowFont())
+                Dim cf As Font = If(a.Options.UseFont, a.Font, RowFont())
                 Dim fore As Color = If(a.ForeColor.IsEmpty, SystemColors.WindowText, a.ForeColor)
-                If a.FontStyleDelta <> FontStyle.Regular Then
+                If a.FontStyleDelta <> FontStyle.Regular AndAlso Not a.Options.UseFont Then
                     Using f As New Font(cf, cf.Style Or a.FontStyleDelta)
                         DrawText(g, de.CellText, f, fore, Rectangle.Inflate(r, -2, 0), a.TextOptions, a.Options.UseTextOptions, HorzAlignment.Near)
                     End Using
@@ -1369,7 +1385,7 @@ Namespace DevExpress.XtraTreeList
         End Sub
 
         Private Shared Sub MergeColors(target As AppearanceObject, src As AppearanceObject)
-            If Not src.BackColor.IsEmpty AndAlso (src.Options.UseBackColor OrElse True) Then target.BackColor = src.BackColor
+            If Not src.BackColor.IsEmpty Then target.BackColor = src.BackColor
             If Not src.ForeColor.IsEmpty Then target.ForeColor = src.ForeColor
         End Sub
 
@@ -1559,13 +1575,17 @@ Namespace DevExpress.XtraTreeList
 
         ' ---- drag and drop -----------------------------------------------------------------
 
+        ''' <summary>A dragged node of this tree may be dropped (moved, or copied with Ctrl) unless a handler or the drag image index (-1) says no.</summary>
         Protected Overrides Sub OnDragOver(e As DragEventArgs)
+            Dim isNode As Boolean = OptionsDragAndDrop.DragNodesMode <> DragNodesMode.None AndAlso e.Data IsNot Nothing AndAlso e.Data.GetDataPresent(GetType(TreeListNode))
+            If isNode Then e.Effect = If((e.KeyState And 8) = 8, DragDropEffects.Copy, DragDropEffects.Move) And e.AllowedEffect
             MyBase.OnDragOver(e)
-            If OptionsDragAndDrop.DragNodesMode = DragNodesMode.None Then Return
+            If Not isNode Then Return
             Dim pt As Point = PointToClient(New Point(e.X, e.Y))
             Dim target As TreeListNode = CalcHitInfo(pt).Node
             Dim ce As New CalcNodeDragImageIndexEventArgs(target, pt, e, If(target Is Nothing, -1, 0))
             RaiseEvent CalcNodeDragImageIndex(Me, ce)
+            If ce.ImageIndex < 0 Then e.Effect = DragDropEffects.None
         End Sub
 
         Protected Overrides Sub OnDragDrop(e As DragEventArgs)

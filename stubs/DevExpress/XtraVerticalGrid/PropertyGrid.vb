@@ -762,7 +762,6 @@ Namespace DevExpress.XtraVerticalGrid.Rows
 
         Friend Sub New(grid As PropertyGridControl)
             Me.Grid = grid
-            Properties.Owner = Me
         End Sub
 
         Public Property Name As String = ""
@@ -813,6 +812,7 @@ Namespace DevExpress.XtraVerticalGrid.Rows
             CategoryName = category
             Properties.Caption = category
             Name = "category_" & Regex.Replace(category, "[^A-Za-z0-9_]", "_")
+            Properties.Owner = Me
         End Sub
 
         Friend ReadOnly Property CategoryName As String
@@ -839,6 +839,7 @@ Namespace DevExpress.XtraVerticalGrid.Rows
             Properties.FieldName = descriptor.Name
             Properties.Caption = If(String.IsNullOrEmpty(descriptor.DisplayName), descriptor.Name, descriptor.DisplayName)
             Properties.ReadOnly = descriptor.IsReadOnly
+            Properties.Owner = Me
         End Sub
 
         Friend ReadOnly Property Descriptor As PropertyDescriptor
