@@ -334,7 +334,7 @@ Partial Friend Class AS_CostUC
             Case optctrlFormUsageEnergyOnly, optctrlFormUsageCSTModule
                 ' In the cost-only usages sizing is always turned off, whatever the sizing data
                 ' held.
-                OptimizationData.OptimizeLevel = GlobalDeclarations.automatedBackgroundCalcNoOptimization
+                OptimizationData.OptimizeLevel = optlevelEnum.optlevelNone
 
                 BeforeCategory = CostData.bho.CostDataType
                 If CostData.bho.NumCostTypes > 0 Then BeforeSingleType = CostData.bho.CostType(1)
@@ -661,7 +661,7 @@ Partial Friend Class AS_CostUC
 
             ' An unrecognised level falls back to Do Not Size.
             Select Case .OptimizeLevel
-                Case GlobalDeclarations.automatedBackgroundCalcNoOptimization
+                Case optlevelEnum.optlevelNone
                     OPT_Optimize_DoNotOptimize.Checked = True
 
                 ' Transfer_OptimizationData writes the literals 2, 4 and 5 for the
@@ -671,10 +671,10 @@ Partial Friend Class AS_CostUC
                 Case OptControlCalcOutputCostsNoOptimization
                     OPT_Optimize_CalculateCosts.Checked = True
 
-                Case GlobalDeclarations.automatedPerformContinuousSizing
+                Case optlevelEnum.optlevelContinous
                     OPT_Optimize_Continuous.Checked = True
 
-                Case GlobalDeclarations.automatedPerformDiscreteSizing
+                Case optlevelEnum.optlevelDiscrete
                     OPT_Optimize_Discrete.Checked = True
 
                 Case Else
@@ -689,9 +689,9 @@ Partial Friend Class AS_CostUC
             ' Transfer_OptimizationData writes 0 for gradient based and 1 for genetic algorithm.
             ' These constants must match those values, or neither button is checked.
             Select Case .GeneralStrategy
-                Case GlobalDeclarations.optctrlDOTCode
+                Case OptStrategyEnum.OptStrategyGradient
                     OPT_Strategy_GradientBased.Checked = True
-                Case GlobalDeclarations.optctrlGACode
+                Case OptStrategyEnum.OptStrategyGenetic
                     OPT_Strategy_GeneticAlgorithm.Checked = True
             End Select
 
@@ -809,7 +809,7 @@ Partial Friend Class AS_CostUC
 
             ' With no sizing button checked, OptimizeLevel keeps its previous value.
             If OPT_Optimize_DoNotOptimize.Checked Then
-                .OptimizeLevel = GlobalDeclarations.automatedBackgroundCalcNoOptimization
+                .OptimizeLevel = optlevelEnum.optlevelNone
 
             ElseIf OPT_Optimize_CalculateCosts.Checked Then
                 .OptimizeLevel = 2
@@ -929,7 +929,7 @@ Partial Friend Class AS_CostUC
 
             ' With neither button checked, CostLevel keeps its previous value.
             If OPT_Optimize_DoNotOptimize.Checked Then
-                .CostLevel = GlobalDeclarations.automatedBackgroundCalcNoOptimization
+                .CostLevel = optlevelEnum.optlevelNone
 
             ElseIf OPT_Optimize_CalculateCosts.Checked Then
                 .CostLevel = 2

@@ -21,7 +21,7 @@ Partial Public Class AnalysisSetup_Form
             Case AnalysisSetup.Section.TransientControl, AnalysisSetup.Section.SolutionControl
                 'No BS
 
-            Case AnalysisSetup.Section.Modules, AnalysisSetup.Section.FluidOptions, AnalysisSetup.Section.Fluid, AnalysisSetup.Section.Sectioning
+            Case AnalysisSetup.Section.Modules, AnalysisSetup.Section.FluidOptions, AnalysisSetup.Section.Fluid, AnalysisSetup.Section.PipeSectioning
                 'No BS
 
             Case AnalysisSetup.Section.EnvironmentalProperties

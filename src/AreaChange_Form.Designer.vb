@@ -13,6 +13,7 @@ Partial Class AreaChange_Form
         InitializeComponent()
     End Sub
 
+    Private ew As Boolean
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
         If Disposing Then

@@ -388,7 +388,7 @@ Partial Friend Class AssignedFlow_Form
 
         LoadCustomData(CMB_CustomList, SpecificJctTypeEnum.Transient_Flow_Jct)
 
-        LoadJctsIntoCombo(CMB_SameAs, SpecificJctTypeEnum.Transient_Flow_Jct, , Me.FormJctObj.Number)
+        LoadJctsIntoCombo(CMB_SameAs, SpecificJctTypeEnum.Transient_Flow_Jct, False, Me.FormJctObj.Number)
 
         ' The parent entry goes at the top with the parent's array index as its item data. The
         ' selection is reset so inserting it does not pick it.

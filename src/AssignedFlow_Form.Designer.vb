@@ -32,6 +32,7 @@ Partial Class AssignedFlow_Form
         Me.CMB_EventSecondLocation_SecondEvent.BindEnd()
     End Sub
 
+    Private FormDisposed As Boolean
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

@@ -24,7 +24,7 @@ Partial Friend Class AssignedFlow_Form
 
     Private Sub ArrangeForm()
 
-        CommonControls.SetFormStyles(Me)
+        CommonControls.SetFormStyles(Me, 0)
 
         OPT_Flow_Volumetric.Visible = False
         OPT_Flow_Mass.Visible = False

@@ -9,6 +9,7 @@ Partial Class Bend_Form
         CommonControls.InitListControls(Me)
     End Sub
 
+    Private jc As Boolean
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

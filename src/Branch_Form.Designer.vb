@@ -31,6 +31,7 @@ Partial Class Branch_Form
         CMB_EventSecondLocation_SecondEvent.BindEnd()
     End Sub
 
+    Private HasDisposed As Boolean
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

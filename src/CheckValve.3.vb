@@ -188,7 +188,7 @@ Partial Class CheckValve
                 ' fills in solver units only when none exist.
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If Not UnitsExist(CloseVelocityUnits) Then
-                        CloseVelocityUnits = SolverUnits(Units_Mod.UnitsTypeEnum.utVelocity)
+                        CloseVelocityUnits = SolverUnits(VELOCITY_UNITS)
                     End If
                 Else
                     CloseVelocityUnits = NewUnitsParam
@@ -210,7 +210,7 @@ Partial Class CheckValve
             Case ChangeParamsEnum.prmJctCheckVlvFBSwingInertia
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If Not UnitsExist(DiskInertiaUserUnits) Then
-                        DiskInertiaUserUnits = SolverUnits(Units_Mod.UnitsTypeEnum.utInertiaMSqLbFtSq)
+                        DiskInertiaUserUnits = SolverUnits(INERTIA_UNITS)
                     End If
                 Else
                     DiskInertiaUserUnits = NewUnitsParam
@@ -245,7 +245,7 @@ Partial Class CheckValve
             Case ChangeParamsEnum.prmJctCheckVlvEstVelMinVelocityToOpen
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If Not UnitsExist(MinFullOpenVelocityUserUnits) Then
-                        MinFullOpenVelocityUserUnits = SolverUnits(Units_Mod.UnitsTypeEnum.utVelocity)
+                        MinFullOpenVelocityUserUnits = SolverUnits(VELOCITY_UNITS)
                     End If
                 Else
                     MinFullOpenVelocityUserUnits = NewUnitsParam
@@ -268,7 +268,7 @@ Partial Class CheckValve
             Case ChangeParamsEnum.prmJctCheckVlvCustomVelPressureToOpen
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If Not UnitsExist(DeltaPressureUnits) Then
-                        DeltaPressureUnits = SolverUnits(Units_Mod.UnitsTypeEnum.utPressure)
+                        DeltaPressureUnits = SolverUnits(PRESSURE_UNITS)
                     End If
                 Else
                     DeltaPressureUnits = NewUnitsParam
@@ -320,7 +320,7 @@ Partial Class CheckValve
             Case ChangeParamsEnum.prmJctCheckVlvFBTransSpringForce
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If Not UnitsExist(ValveClosedForceUserUnits) Then
-                        ValveClosedForceUserUnits = SolverUnits(Units_Mod.UnitsTypeEnum.utForce)
+                        ValveClosedForceUserUnits = SolverUnits(FORCE_UNITS)
                     End If
                 Else
                     ValveClosedForceUserUnits = NewUnitsParam
@@ -341,7 +341,7 @@ Partial Class CheckValve
             Case ChangeParamsEnum.prmJctCheckVlvFBSwingSpringTorque
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If Not UnitsExist(ValveClosedTorqueUserUnits) Then
-                        ValveClosedTorqueUserUnits = SolverUnits(Units_Mod.UnitsTypeEnum.utTorque)
+                        ValveClosedTorqueUserUnits = SolverUnits(TORQUE_UNITS)
                     End If
                 Else
                     ValveClosedTorqueUserUnits = NewUnitsParam
@@ -411,7 +411,7 @@ Partial Class CheckValve
                     ' CdA units are applied for every loss type, even when the value change ends
                     ' as a conflict.
                     If Not UnitsExist(RestrictedAreaUnits) Then
-                        RestrictedAreaUnits = SolverUnits(Units_Mod.UnitsTypeEnum.utArea)
+                        RestrictedAreaUnits = SolverUnits(AREA_UNITS)
                     End If
                 Else
                     RestrictedAreaUnits = NewUnitsParam

@@ -339,7 +339,7 @@ Partial Friend Class CheckValve
 					'raw data - test existence
 					DataSetIndex = ComponentData.RawDataManager.GetDataSetIndex(Parent.RawDataFileName)
 					If DataSetIndex > 0 Then
-						If ComponentData.RawDataManager.Item(DataSetIndex).NumDataPoints > 1 Then DataFileOK = True
+						If ComponentData.RawDataManager(DataSetIndex).NumDataPoints > 1 Then DataFileOK = True
 					End If
 				Else
 					' For a fitted curve, at least one nonzero constant is needed. All zeros, or a

@@ -139,11 +139,11 @@ Partial Friend Class CheckValve_Form
 
                     Case 1
 
-                        Call CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", , , , , ErrorsFound)
+                        Call CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0, 0, 0, 2, ErrorsFound)
 
                     Case 2
 
-                        Call CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", , , , , ErrorsFound)
+                        Call CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0, 0, 0, 2, ErrorsFound)
 
                     Case 3
 
@@ -152,7 +152,7 @@ Partial Friend Class CheckValve_Form
                             ' constant loss options. The parameter name passed is the column's
                             ' header text, so the check follows whatever caption that column
                             ' carries.
-                            Call CommonControls.CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), , , , , ErrorsFound)
+                            Call CommonControls.CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0, 0, 0, 2, ErrorsFound)
                         End If
 
                 End Select

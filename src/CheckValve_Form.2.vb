@@ -22,6 +22,7 @@ Partial Class CheckValve_Form
         InitializeComponent()
     End Sub
 
+    Private lu As Boolean
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

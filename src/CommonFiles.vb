@@ -696,7 +696,7 @@ ErrorHandler:
     ''' <param name="WriteToLogFile">0 or 2 - the line is written to the debug file; other values write nothing</param>
     ''' <param name="DoNotWriteTime">Don't add date/time to start of messages - Used if writing multiple lines and in EXE_Mode=False</param>
     ''' <remarks></remarks>
-    Friend Sub WriteDebugLineToFile(ByRef DebugLine As String, ByVal FileNum As Integer, Optional ByRef FileName As String = "", Optional ByRef PathType As Integer = 8, Optional ByVal WriteToLogFile As Integer = 0, Optional ByVal DoNotWriteTime As Boolean = False)
+    Friend Sub WriteDebugLineToFile(ByRef DebugLine As String, Optional ByVal FileNum As Integer = 0, Optional ByRef FileName As String = "", Optional ByRef PathType As Integer = 8, Optional ByVal WriteToLogFile As Integer = 0, Optional ByVal DoNotWriteTime As Boolean = False)
         ' if the file number equals 0 the file will be opened here and closed here.
 
         If EXE_Mode = True Then On Error Resume Next

@@ -453,7 +453,7 @@ RoutineError:
     ''' -1.05E+30, and type 0 is stored as -1.0E+29 with threshold -1.5E+29. An OutputType outside 0
     ''' to 6 returns 0.
     ''' </summary>
-    Friend Function GetSpecialOutputFlags(ByRef OutputType As Integer, Optional ByRef CheckingValue As Boolean = False) As Double
+    Friend Function GetSpecialOutputFlags(Optional ByRef OutputType As Integer = 0, Optional ByRef CheckingValue As Boolean = False) As Double
         If EXE_Mode Then On Error GoTo RoutineError
         Dim HiddenNumber As Double
 

@@ -37,25 +37,25 @@ Partial Module ComponentData
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeLength)
                 ' Values are written with CStr, which formats by the current culture. Any caller
                 ' outside this process that parses Value must use the same culture.
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).LengthTotal)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).LengthUnits
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).LengthTotal)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).LengthUnits
 
             Case ChangeParamsEnum.prmPipeDesignFctAddLoss
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeDesignFctAddLoss)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).DesignFactorLosses)
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).DesignFactorLosses)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeDesignFctHT
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeDesignFctHT)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).DesignFactorHeatTransfer)
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).DesignFactorHeatTransfer)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeDesignFct
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeDesignFct)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).DesignFactor)
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).DesignFactor)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeSpecialCond
@@ -73,43 +73,43 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmPipeName
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeName)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).ScalingFactor)
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).ScalingFactor)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeNameValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeDesignFctHT)
-                ParamInfo.Value = PipeObj.Item(ObjInfo.Index).Name
+                ParamInfo.Value = PipeObj(ObjInfo.Index).Name
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeInitialGuessFlowrate
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeInitialGuessFlowrate)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).InitialFlow)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).InitialFlowUnits
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).InitialFlow)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).InitialFlowUnits
 
             Case ChangeParamsEnum.prmPipeNominalSizeSet
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeNominalSizeSet)
-                ParamInfo.Value = PipeObj.Item(ObjInfo.Index).Size
+                ParamInfo.Value = PipeObj(ObjInfo.Index).Size
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeNominalTypeSet
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeNominalTypeSet)
-                ParamInfo.Value = PipeObj.Item(ObjInfo.Index).MaterialType
+                ParamInfo.Value = PipeObj(ObjInfo.Index).MaterialType
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeMaterial
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeMaterial)
-                ParamInfo.Value = PipeObj.Item(ObjInfo.Index).Material
+                ParamInfo.Value = PipeObj(ObjInfo.Index).Material
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeID
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeID)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).ID)
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).ID)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeDuctHeight
@@ -119,144 +119,144 @@ Partial Module ComponentData
                 ' units. Duct width, wetted perimeter and annular OD all read
                 ' NonCylinderDimension2. Nothing checks the pipe's cross-section, so any of these
                 ' IDs returns the stored number.
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).NonCylinderDimension1)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).NonCylinderDimension1Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).NonCylinderDimension1)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).NonCylinderDimension1Units
 
             Case ChangeParamsEnum.prmPipeDuctWidth
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeDuctWidth)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).NonCylinderDimension2)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).NonCylinderDimension2Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).NonCylinderDimension2)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).NonCylinderDimension2Units
 
             Case ChangeParamsEnum.prmPipeFlowArea
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeFlowArea)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).NonCylinderDimension1)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).NonCylinderDimension1Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).NonCylinderDimension1)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).NonCylinderDimension1Units
 
             Case ChangeParamsEnum.prmPipeWetPerim
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeWetPerim)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).NonCylinderDimension2)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).NonCylinderDimension2Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).NonCylinderDimension2)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).NonCylinderDimension2Units
 
             Case ChangeParamsEnum.prmPipeSpecifiedLoss
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeSpecifiedLoss)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).Losses)
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).Losses)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmPipeRoughnessValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeRoughnessValue)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).Roughness)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).RoughnessUnits
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).Roughness)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).RoughnessUnits
 
             Case ChangeParamsEnum.prmPipeHeatFlux
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeHeatFlux)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).U)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).U_Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).U)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).U_Units
 
             Case ChangeParamsEnum.prmPipeHeatRate
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeHeatRate)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).U)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).U_Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).U)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).U_Units
 
             Case ChangeParamsEnum.prmPipeAmbTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeAmbTemp)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).AmbientTemperature)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).AmbientTemperatureUnits
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).AmbientTemperature)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).AmbientTemperatureUnits
 
 
             Case ChangeParamsEnum.prmPipeAmbVelocity
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeAmbVelocity)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).AmbientFluidVelocity)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).AmbientFluidVelocityUnits
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).AmbientFluidVelocity)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).AmbientFluidVelocityUnits
 
             Case ChangeParamsEnum.prmPipeSoilTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeSoilTemp)
                 ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).AmbientTemperature)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).AmbientTemperatureUnits
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).AmbientTemperatureUnits
 
             Case ChangeParamsEnum.prmPipeBuriedDepth
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeBuriedDepth)
                 ' Buried depth is the Thickness of the ground entry in the pipe's HTResistance
                 ' list. It is reported in PipeSoilDepthUnits, not in a unit read from that entry.
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).HTResistance(HTResistanceIndexEnum.idxGround).Thickness)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).PipeSoilDepthUnits
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).HTResistance(HTResistanceIndexEnum.idxGround).Thickness)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).PipeSoilDepthUnits
 
             Case ChangeParamsEnum.prmPipeUserExtConvectionCoeff
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeUserExtConvectionCoeff)
                 ' Both convection coefficients are reported in the pipe's U_Units, the same units
                 ' returned for the heat flux setting.
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).HTResistance(HTResistanceIndexEnum.idxGround).ConvectionCoeff)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).U_Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).HTResistance(HTResistanceIndexEnum.idxGround).ConvectionCoeff)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).U_Units
 
             Case ChangeParamsEnum.prmPipeUserIntConvectionCoeff
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeUserIntConvectionCoeff)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).HTResistance(HTResistanceIndexEnum.idxInnerPipe).ConvectionCoeff)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).U_Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).HTResistance(HTResistanceIndexEnum.idxInnerPipe).ConvectionCoeff)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).U_Units
 
             Case ChangeParamsEnum.prmPipeAnnularOD
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeAnnularOD)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).NonCylinderDimension2)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).NonCylinderDimension2Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).NonCylinderDimension2)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).NonCylinderDimension2Units
 
             Case ChangeParamsEnum.prmPipeAnnularID
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeAnnularID)
-                ParamInfo.Value = CStr(PipeObj.Item(ObjInfo.Index).NonCylinderDimension1)
-                ParamInfo.ReturnUnits = PipeObj.Item(ObjInfo.Index).NonCylinderDimension1Units
+                ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).NonCylinderDimension1)
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).NonCylinderDimension1Units
 
                 'JUNCTIONS
                 '---------
             Case ChangeParamsEnum.prmJctCommInitialGuessTemperature
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCommInitialGuessTemperature)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).InitialTemperature)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).InitialTemperatureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).InitialTemperature)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).InitialTemperatureUnits
 
             Case ChangeParamsEnum.prmJctAChangeLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctAChangeLossValue)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JAreaChange.LossValueUser)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JAreaChange.LossValueUser)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctAChangeCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctAChangeCdA)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JAreaChange.RestrictedArea)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JAreaChange.RestrictedArea)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctBranchImposedFlow
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctBranchImposedFlow)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JBranch.BoundaryFlow)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JBranch.BoundaryFlowUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JBranch.BoundaryFlow)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JBranch.BoundaryFlowUnits
 
             Case ChangeParamsEnum.prmJctBranchImposedTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctBranchImposedTemp)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JBranch.BoundaryTemperature)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JBranch.BoundaryTemperatureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JBranch.BoundaryTemperature)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JBranch.BoundaryTemperatureUnits
 
             Case ChangeParamsEnum.prmJctCheckVlvLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvLossValue)
-                Select Case (JctObj.Item(ObjInfo.Index).JCheckValve.LossType)
+                Select Case (JctObj(ObjInfo.Index).JCheckValve.LossType)
                     ' Only the coefficient, Fanno and Crane loss types report a user loss value
                     ' for a check valve.
                     Case lossTypeEnum.lossCoefficient, lossTypeEnum.lossFanno, lossTypeEnum.lossCrane
-                        ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JCheckValve.LossValueUser)
+                        ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JCheckValve.LossValueUser)
                         ParamInfo.ReturnUnits = "None"
                     Case Else
                         ' "N/A" in both Value and ReturnUnits marks a setting the current loss
@@ -269,7 +269,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvFBArea
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvFBArea)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     ' Swing-check and translating-disk valves keep disk area in separate fields
                     ' with separate units. The inertia model picks the field, and any other model
                     ' gets "N/A".
@@ -289,7 +289,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvEstVelDecelerationInterval
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvEstVelDecelerationInterval)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     ' The deceleration window is reported only for the close-on-deceleration
                     ' model.
                     If (.ValveInertiaModel = CheckValve.checkvalveInertiaType.CloseOnDeceleration) Then
@@ -304,7 +304,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvFBSwingDistanceToCG
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvFBSwingDistanceToCG)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     If (.ValveInertiaModel = CheckValve.checkvalveInertiaType.SwingCheck) Then
                         ParamInfo.Value = CStr(.LengthToCGUser)
                         ParamInfo.ReturnUnits = .LengthToCGUserUnits
@@ -317,7 +317,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvCustomVelForwardCloseVelocity
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvCustomVelForwardCloseVelocity)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     ' Close velocity here and pressure to open below apply only to the Traditional
                     ' inertia model.
                     If (.ValveInertiaModel = CheckValve.checkvalveInertiaType.Traditional) Then
@@ -332,7 +332,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvFBSwingInertia
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvFBSwingInertia)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     If (.ValveInertiaModel = CheckValve.checkvalveInertiaType.SwingCheck) Then
                         ParamInfo.Value = CStr(.DiskInertiaUser)
                         ParamInfo.ReturnUnits = .DiskInertiaUserUnits
@@ -345,7 +345,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvFBTransMaxLength
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvFBTransMaxLength)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     ' Maximum travel length and closed spring force apply only to the
                     ' translating-disk model.
                     If (.ValveInertiaModel = CheckValve.checkvalveInertiaType.TranslatingDisk) Then
@@ -376,7 +376,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvCustomVelPressureToOpen
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvCustomVelPressureToOpen)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     If (.ValveInertiaModel = CheckValve.checkvalveInertiaType.Traditional) Then
                         ParamInfo.Value = CStr(.DeltaPressure)
                         ParamInfo.ReturnUnits = .DeltaPressureUnits
@@ -389,7 +389,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvFBSpringConst
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvFBSpringConst)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     Select Case (.ValveInertiaModel)
                         Case CheckValve.checkvalveInertiaType.SwingCheck
                             ParamInfo.Value = CStr(.SpringConstantUser)
@@ -419,7 +419,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvFBSwingSpringTorque
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvFBSwingSpringTorque)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     ' VB And does not short-circuit, so UnitsExist is called even when the model
                     ' is not swing check. The closed torque is reported only for a swing check
                     ' whose spring constant units are also present.
@@ -435,7 +435,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvFBWeight
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvFBWeight)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     Select Case (.ValveInertiaModel)
                         Case CheckValve.checkvalveInertiaType.SwingCheck
                             ParamInfo.Value = CStr(.DiskWeightUser)
@@ -452,7 +452,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvXt
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvXt)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     Select Case (.LossType)
                         ' Xt here and CdA below both read the check valve's RestrictedArea. The
                         ' loss type decides which ID reports it: coefficient or Crane for Xt,
@@ -469,7 +469,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCheckVlvCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCheckVlvCdA)
-                With JctObj.Item(ObjInfo.Index).JCheckValve
+                With JctObj(ObjInfo.Index).JCheckValve
                     Select Case (.LossType)
                         Case lossTypeEnum.FannoFlowGivenCd, lossTypeEnum.UserGiven
                             ParamInfo.Value = CStr(.RestrictedArea)
@@ -483,13 +483,13 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCtrlValveSetting
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCtrlValveSetting)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JControlValve.ControlValue)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JControlValve.ControlValue)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctCtrlValveFullOpenLoss
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCtrlValveFullOpenLoss)
-                With JctObj.Item(ObjInfo.Index).JControlValve
+                With JctObj(ObjInfo.Index).JControlValve
                     Select Case (.LossType)
                         Case lossTypeEnum.lossCoefficient, lossTypeEnum.lossFanno, lossTypeEnum.lossCrane
                             ParamInfo.Value = CStr(.FullOpenLoss)
@@ -503,7 +503,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctCtrlValveXt
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctCtrlValveXt)
-                With JctObj.Item(ObjInfo.Index).JControlValve
+                With JctObj(ObjInfo.Index).JControlValve
                     Select Case (.LossType)
                         Case lossTypeEnum.lossCoefficient, lossTypeEnum.lossCrane
                             ParamInfo.Value = CStr(.FullOpenXt)
@@ -517,7 +517,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctElbowLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctElbowLossValue)
-                With JctObj.Item(ObjInfo.Index).JElbow
+                With JctObj(ObjInfo.Index).JElbow
                     ' An elbow reports a user loss value only when ElbowType is 3.
                     If (.ElbowType = 3) Then
                         ParamInfo.Value = CStr(.LossValueUser)
@@ -531,25 +531,25 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctElbowCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctElbowCdA)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JElbow.RestrictedArea)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JElbow.RestrictedAreaUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JElbow.RestrictedArea)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JElbow.RestrictedAreaUnits
 
             Case ChangeParamsEnum.prmJctFlowKnownFlowSet
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctFlowKnownFlowSet)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JFlowKnown.Flow)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JFlowKnown.FlowUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JFlowKnown.Flow)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JFlowKnown.FlowUnits
 
             Case ChangeParamsEnum.prmJctFlowKnownFlowTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctFlowKnownFlowTemp)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JFlowKnown.Temperature)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JFlowKnown.TemperatureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JFlowKnown.Temperature)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JFlowKnown.TemperatureUnits
 
             Case ChangeParamsEnum.prmJctGenCompLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctGenCompLossValue)
-                With JctObj.Item(ObjInfo.Index).JGenComp
+                With JctObj(ObjInfo.Index).JGenComp
                     ' The general component loss value applies only to LossType 0 or 1. The screen
                     ' below uses the same rule.
                     If (.LossType = 0 Or .LossType = 1) Then
@@ -564,13 +564,13 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctGenCompCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctGenCompCdA)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JGenComp.RestrictedArea)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JGenComp.RestrictedAreaUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JGenComp.RestrictedArea)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JGenComp.RestrictedAreaUnits
 
             Case ChangeParamsEnum.prmJctHEXLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXLossValue)
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If (.LossType = 0 Or .LossType = 1) Then
                         ParamInfo.Value = CStr(.LossValueUser)
                         ParamInfo.ReturnUnits = "None"
@@ -583,7 +583,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXHeatRate
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXHeatRate)
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     ' Heat rate is reported only when HexType is 0.
                     If (.HexType = 0) Then
                         ParamInfo.Value = CStr(.HeatRate)
@@ -597,7 +597,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXControlTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXControlTemp)
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If (.HexType = 7 Or .HexType = 8) Then
                         ParamInfo.Value = CStr(.HeatRate)
                         ParamInfo.ReturnUnits = .HeatRateUnits
@@ -610,7 +610,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXSecFlow
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXSecFlow)
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     ' Secondary-side flow, temperature, specific heat, coefficient and area apply
                     ' only to HexType 1 through 6 inclusive.
                     If (.HexType >= 1 And .HexType <= 6) Then
@@ -625,7 +625,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXSecTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXSecTemp)
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If (.HexType >= 1 And .HexType <= 6) Then
                         ParamInfo.Value = CStr(.SecondInletTemp)
                         ParamInfo.ReturnUnits = .SecondInletTempUnits
@@ -638,7 +638,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXSecSpecHeat
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXSecSpecHeat)
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If (.HexType >= 1 And .HexType <= 6) Then
                         ParamInfo.Value = CStr(.SecondSpecificHeat)
                         ParamInfo.ReturnUnits = .SecondSpecificHeatUnits
@@ -651,7 +651,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXOverallHTCoef
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXOverallHTCoef)
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If (.HexType >= 1 And .HexType <= 6) Then
                         ParamInfo.Value = CStr(.SecondConvCoefficient)
                         ParamInfo.ReturnUnits = .SecondConvCoefficientUnits
@@ -664,7 +664,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXHTArea
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXHTArea)
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If (.HexType >= 1 And .HexType <= 6) Then
                         ParamInfo.Value = CStr(.SecondArea)
                         ParamInfo.ReturnUnits = .SecondAreaUnits
@@ -677,7 +677,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXDesignFctHT
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctHEXDesignFctHT)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JHeatExch.DesignFactorHeatTransfer)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JHeatExch.DesignFactorHeatTransfer)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctHEXThermalModel
@@ -687,13 +687,13 @@ Partial Module ComponentData
                 ' the others set by literal strings below, does not come from GetChangeParamText,
                 ' so renaming it is done here.
                 ParamInfo.Name = "Thermal Model"
-                ParamInfo.Value = Junction_Mod.HeatExchTypeText(JctObj.Item(ObjInfo.Index).JHeatExch.HexType)
+                ParamInfo.Value = Junction_Mod.HeatExchTypeText(JctObj(ObjInfo.Index).JHeatExch.HexType)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctHEXSecConvectionCoeff
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = "Secondary Convection Coefficient"
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     ' AndAlso means the Estimated-mode check is made only for HexType 1 to 6. The
                     ' reference, viscosity, exponent and metal settings below all share this same
                     ' test.
@@ -710,13 +710,13 @@ Partial Module ComponentData
                 ParamInfo.DataType = "String"
                 ParamInfo.Name = "Overall U Calculation Mode"
                 ' The U calculation mode is also returned as text, with units "None".
-                ParamInfo.Value = Junction_Mod.UCalculationModeText(JctObj.Item(ObjInfo.Index).JHeatExch.OverallUCalculationMode)
+                ParamInfo.Value = Junction_Mod.UCalculationModeText(JctObj(ObjInfo.Index).JHeatExch.OverallUCalculationMode)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctHEXRefConvectionCoeff
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = "Reference Convection Coefficient"
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If ((.HexType >= 1 And .HexType <= 6) AndAlso .OverallUCalculationMode = HeatExchanger.OverallUMode.Estimated) Then
                         ParamInfo.Value = CStr(.ConvectionCoeff_Ref)
                         ParamInfo.ReturnUnits = .ConvectionCoeffUnits_Ref
@@ -729,7 +729,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXRefMassFlow
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = "Reference Mass Flow"
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If ((.HexType >= 1 And .HexType <= 6) AndAlso .OverallUCalculationMode = HeatExchanger.OverallUMode.Estimated) Then
                         ParamInfo.Value = CStr(.MassFlow_Ref)
                         ParamInfo.ReturnUnits = .MassFlowUnits_Ref
@@ -742,7 +742,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXRefDynamicViscosity
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = "Reference Dynamic Viscosity"
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If ((.HexType >= 1 And .HexType <= 6) AndAlso .OverallUCalculationMode = HeatExchanger.OverallUMode.Estimated) Then
                         ParamInfo.Value = CStr(.DynamicViscosity_Ref)
                         ParamInfo.ReturnUnits = .DynamicViscosityUnits_Ref
@@ -755,7 +755,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXReynoldsRatioExponent
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = "Reynolds Ratio Exponent"
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If ((.HexType >= 1 And .HexType <= 6) AndAlso .OverallUCalculationMode = HeatExchanger.OverallUMode.Estimated) Then
                         ParamInfo.Value = CStr(.ReynoldsRatioExponent)
                     Else
@@ -769,7 +769,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXMetalConductivity
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = "Metal Conduction Coefficient"
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If ((.HexType >= 1 And .HexType <= 6) AndAlso .OverallUCalculationMode = HeatExchanger.OverallUMode.Estimated) Then
                         ParamInfo.Value = CStr(.MetalConductivity)
                         ParamInfo.ReturnUnits = .MetalConductivityUnits
@@ -782,7 +782,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctHEXConductiveLength
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = "Effective Conductive Length"
-                With JctObj.Item(ObjInfo.Index).JHeatExch
+                With JctObj(ObjInfo.Index).JHeatExch
                     If ((.HexType >= 1 And .HexType <= 6) AndAlso .OverallUCalculationMode = HeatExchanger.OverallUMode.Estimated) Then
                         ParamInfo.Value = CStr(.MetalThickness)
                         ParamInfo.ReturnUnits = .MetalThicknessUnits
@@ -795,7 +795,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctOrificeLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctOrificeLossValue)
-                With JctObj.Item(ObjInfo.Index).JOrifice
+                With JctObj(ObjInfo.Index).JOrifice
                     ' Orifice loss value and flow area are reported only for LossType 0, 1 or 14.
                     ' Both cases use this same test, so a change to one usually belongs in the
                     ' other too.
@@ -811,7 +811,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctOrificeBackPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctOrificeBackPres)
-                With JctObj.Item(ObjInfo.Index).JOrifice
+                With JctObj(ObjInfo.Index).JOrifice
                     ' Back pressure is reported for any nonzero orifice ExitType.
                     If (.ExitType <> 0) Then
                         ParamInfo.Value = CStr(.BackPressure)
@@ -825,7 +825,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctOrificeBackTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctOrificeBackTemp)
-                With JctObj.Item(ObjInfo.Index).JOrifice
+                With JctObj(ObjInfo.Index).JOrifice
                     If (.ExitType And Output_Mod.IsHeatTransferModeled()) Then
                         ParamInfo.Value = CStr(.BackTemperature)
                         ParamInfo.ReturnUnits = .BackTemperatureUnits
@@ -838,7 +838,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctOrificeAreaOrDiameter
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctOrificeAreaOrDiameter)
-                With JctObj.Item(ObjInfo.Index).JOrifice
+                With JctObj(ObjInfo.Index).JOrifice
                     If (.LossType = 0 OrElse .LossType = 1 OrElse .LossType = 14) Then
                         ParamInfo.Value = CStr(.FlowArea)
                         ParamInfo.ReturnUnits = .FlowAreaUnits
@@ -851,14 +851,14 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctOrificeCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctOrificeCdA)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JOrifice.RestrictedArea)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JOrifice.RestrictedAreaUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JOrifice.RestrictedArea)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JOrifice.RestrictedAreaUnits
 
             Case ChangeParamsEnum.prmJctPresKnownPressureSet
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPresKnownPressureSet)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JPresKnown.Pressure)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JPresKnown.PressureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JPresKnown.Pressure)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JPresKnown.PressureUnits
 
             Case ChangeParamsEnum.prmJctPresKnownTemp
                 ParamInfo.DataType = "Single"
@@ -866,8 +866,8 @@ Partial Module ComponentData
                 ' The known-pressure temperature is reported only when the model includes heat
                 ' transfer. Otherwise both fields are "N/A".
                 If (Output_Mod.IsHeatTransferModeled()) Then
-                    ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JPresKnown.Temperature)
-                    ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JPresKnown.TemperatureUnits
+                    ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JPresKnown.Temperature)
+                    ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JPresKnown.TemperatureUnits
                 Else
                     ParamInfo.Value = "N/A"
                     ParamInfo.ReturnUnits = "N/A"
@@ -876,19 +876,19 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctReliefVlvLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvLossValue)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JReliefValve.LossValueUser)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JReliefValve.LossValueUser)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctReliefVlvSetPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvSetPres)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JReliefValve.CrackPressure)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JReliefValve.CrackPressureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JReliefValve.CrackPressure)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JReliefValve.CrackPressureUnits
 
             Case ChangeParamsEnum.prmJctReliefVlvBackPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvBackPres)
-                With JctObj.Item(ObjInfo.Index).JReliefValve
+                With JctObj(ObjInfo.Index).JReliefValve
                     ' Back pressure here and exit temperature below are reported only for
                     ' ValveType 2.
                     If (.ValveType = 2) Then
@@ -903,7 +903,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctReliefVlvXt
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvXt)
-                With JctObj.Item(ObjInfo.Index).JReliefValve
+                With JctObj(ObjInfo.Index).JReliefValve
                     Select Case (.LossType)
                         ' There is no Else here. For any other loss type, neither Value nor
                         ' ReturnUnits is assigned, so both keep what the caller passed in.
@@ -918,7 +918,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctReliefVlvCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvCdA)
-                With JctObj.Item(ObjInfo.Index).JReliefValve
+                With JctObj(ObjInfo.Index).JReliefValve
                     Select Case (.LossType)
                         ' Xt above and CdA here both read RestrictedArea. LossType 0, 5, 7 or 8
                         ' reports it as Xt, and 1, 3 or 12 as CdA. Other loss types leave Value
@@ -932,25 +932,25 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctReliefVlvBlowdownPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvBlowdownPres)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JReliefValve.BlowdownPressure)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JReliefValve.BlowdownPressureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JReliefValve.BlowdownPressure)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JReliefValve.BlowdownPressureUnits
 
             Case ChangeParamsEnum.prmJctReliefVlvOverPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvOverPres)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JReliefValve.OverPressure)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JReliefValve.OverPressureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JReliefValve.OverPressure)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JReliefValve.OverPressureUnits
 
             Case ChangeParamsEnum.prmJctReliefVlvRemoteHighPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvRemoteHighPres)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JReliefValve.RemoteSetpointHigh)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JReliefValve.RemoteSetpointHighUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JReliefValve.RemoteSetpointHigh)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JReliefValve.RemoteSetpointHighUnits
 
             Case ChangeParamsEnum.prmJctReliefVlvRemoteLowPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvRemoteLowPres)
-                With JctObj.Item(ObjInfo.Index).JReliefValve
+                With JctObj(ObjInfo.Index).JReliefValve
                     ' The low remote setpoint needs both remote sensing and surge anticipation.
                     ' The high setpoint above is reported without any condition.
                     If (.UseRemoteSensing And .UseSurgeAnticipation) Then
@@ -965,7 +965,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctReliefVlvExitTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctReliefVlvExitTemp)
-                With JctObj.Item(ObjInfo.Index).JReliefValve
+                With JctObj(ObjInfo.Index).JReliefValve
                     If (.ValveType = 2) Then
                         ParamInfo.Value = CStr(.ExitTemperature)
                         ParamInfo.ReturnUnits = .ExitTemperatureUnits
@@ -981,7 +981,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpFlow
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpFlow)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' Design flow, and nominal efficiency further down, are reported only for
                     ' PumpType 1 or 2.
                     If (.PumpType = 1 Or .PumpType = 2) Then
@@ -995,7 +995,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpControlPoint
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpControlPoint)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     'Control point set up is only available for variable speed pumps at this time.
                     If (.PumpType = pumpTypeEnum.PumpTypeCurve And .ControlType > 0) Then
                         ' The control value applies only to variable speed pumps with a
@@ -1010,7 +1010,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpSpeedRPM
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpSpeedRPM)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     If (.PumpCategory = PumpCategoryEnum.StandardModels) Then
                         ' Rated speed is reported only for standard-model pumps, with units
                         ' "None".
@@ -1024,7 +1024,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpChkVlvVelToClose
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpChkVlvVelToClose)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' Closing velocity and the reopen head difference both require an integral
                     ' check valve.
                     If (.IntegralCheckValve = True) Then
@@ -1038,7 +1038,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpChkVlvDeltaHeadReopen
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpChkVlvDeltaHeadReopen)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     If (.IntegralCheckValve = True) Then
                         ParamInfo.Value = CStr(.DeltaPressure)
                         ParamInfo.ReturnUnits = .DeltaPressureUnits
@@ -1050,7 +1050,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpSubmergedSuctionPress
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpSubmergedSuctionPress)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' SubmergedPumpPressure is reported under this ID only for the Pressure
                     ' surface type. Any other surface type reports the same field under the
                     ' surface pressure or HGL ID below. For a submerged pump, exactly one of the
@@ -1066,7 +1066,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpImpellerRatioPct
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpImpellerRatioPct)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' The impeller value is reported only when variation is by impeller ratio.
                     If (.ImpellerVariationType = ImpellerTypeEnum.ImpellerRatio) Then
                         ParamInfo.Value = CStr(.ImpellerData)
@@ -1079,7 +1079,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpPDNumHeads
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpPDNumHeads)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' The head count applies only to positive displacement pumps whose flow rate
                     ' comes from speed, with or without a preset.
                     If (.PumpCategory = PumpCategoryEnum.PositiveDisplacement And _
@@ -1095,7 +1095,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpPDOperatingSpeed
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpPDOperatingSpeed)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' This test differs from the head count one above. The FromSpeedAndPreset flow
                     ' type does not qualify here, but PumpType 6 does, as long as the pump
                     ' category is positive displacement. AndAlso skips the flow type and pump type
@@ -1114,7 +1114,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpNominalEff
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpNominalEff)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     If (.PumpType = 1 Or .PumpType = 2) Then
                         ParamInfo.Value = CStr(.NominalEfficiency)
                         ParamInfo.ReturnUnits = .NominalEfficiencyUnits
@@ -1126,7 +1126,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpSurfacePressureHGL
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpSurfacePressureHGL)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     If (.SubmergedPump And .SubmergedPumpSurfaceType <> SubmergedPumpSurfaceTypeEnum.Pressure) Then
                         ParamInfo.Value = CStr(.SubmergedPumpPressure)
                         ParamInfo.ReturnUnits = .SubmergedPumpPressureUnits
@@ -1139,7 +1139,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpLiquidDepth
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpLiquidDepth)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' Liquid depth needs the SurfaceConditions surface type on a submerged pump.
                     ' The suction temperature below also needs heat transfer to be modeled.
                     If (.SubmergedPump And .SubmergedPumpSurfaceType = SubmergedPumpSurfaceTypeEnum.SurfaceConditions) Then
@@ -1153,7 +1153,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpSuctionTeperature
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpSuctionTeperature)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' And evaluates IsHeatTransferModeled even when the pump is not submerged.
                     If (.SubmergedPump = True And .SubmergedPumpSurfaceType = SubmergedPumpSurfaceTypeEnum.SurfaceConditions _
                     And Output_Mod.IsHeatTransferModeled()) Then
@@ -1167,7 +1167,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctPumpPolyConst
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpPolyConst)
-                With JctObj.Item(ObjInfo.Index).JPump
+                With JctObj(ObjInfo.Index).JPump
                     ' The polytropic constant is reported only when ThermalEffType is 1.
                     If (.ThermalEffType = 1) Then
                         ParamInfo.Value = CStr(.PolytropicConstant)
@@ -1182,7 +1182,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctScreenLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctScreenLossValue)
-                With JctObj.Item(ObjInfo.Index).JScreen
+                With JctObj(ObjInfo.Index).JScreen
                     If (.LossType = 0 Or .LossType = 1) Then
                         ParamInfo.Value = CStr(.LossValueUser)
                         ParamInfo.ReturnUnits = "None"
@@ -1194,13 +1194,13 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctScreenCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctScreenCdA)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JScreen.RestrictedArea)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JScreen.RestrictedAreaUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JScreen.RestrictedArea)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JScreen.RestrictedAreaUnits
 
             Case ChangeParamsEnum.prmJctSprayLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayLossValue)
-                With JctObj.Item(ObjInfo.Index).JScreen
+                With JctObj(ObjInfo.Index).JScreen
                     If (.LossType = 0 Or .LossType = 1) Then
                         ParamInfo.Value = CStr(.LossValue)
                         ParamInfo.ReturnUnits = "None"
@@ -1212,7 +1212,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctSprayFlowArea
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayFlowArea)
-                With JctObj.Item(ObjInfo.Index).JSpray
+                With JctObj(ObjInfo.Index).JSpray
                     ' Flow area and exit temperature apply only to spray LossType 0. The exit
                     ' pressure below is reported for every loss type.
                     If (.LossType = 0) Then
@@ -1226,7 +1226,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctSprayNumHoles
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayNumHoles)
-                With JctObj.Item(ObjInfo.Index).JSpray
+                With JctObj(ObjInfo.Index).JSpray
                     ' And binds tighter than Or, so this reads (LossType 0 And SprayType 1) Or
                     ' LossType 1. With LossType 1 the hole count is reported for any spray type.
                     If (.LossType = 0 And .SprayType = 1 Or .LossType = 1) Then
@@ -1240,14 +1240,14 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctSprayExitPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayExitPres)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JSpray.ExitPressure)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JSpray.ExitPressureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JSpray.ExitPressure)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JSpray.ExitPressureUnits
 
             Case ChangeParamsEnum.prmJctSprayExitTemp
 
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayExitTemp)
-                With JctObj.Item(ObjInfo.Index).JSpray
+                With JctObj(ObjInfo.Index).JSpray
                     If (.LossType = 0) Then
                         ParamInfo.Value = CStr(.ExitTemperature)
                         ParamInfo.ReturnUnits = .ExitTemperatureUnits
@@ -1259,37 +1259,37 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctSprayCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayCdA)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JSpray.RestrictedArea)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JSpray.RestrictedAreaUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JSpray.RestrictedArea)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JSpray.RestrictedAreaUnits
 
             Case ChangeParamsEnum.prmJctSprayLossType
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayLossType)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JSpray.LossType)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JSpray.LossType)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctSprayGeometry
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayGeometry)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JSpray.SprayType)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JSpray.SprayType)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctSprayExitType
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctSprayExitType)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JSpray.ExitPressureType)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JSpray.ExitPressureType)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctTankSurfPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctTankSurfPres)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JTank.SurfacePressure)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JTank.SurfacePressureUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JTank.SurfacePressure)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JTank.SurfacePressureUnits
 
             Case ChangeParamsEnum.prmJctTankTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctTankTemp)
-                With JctObj.Item(ObjInfo.Index).JTank
+                With JctObj(ObjInfo.Index).JTank
                     ' Tank temperature is reported only when heat transfer is modeled.
                     If (Output_Mod.IsHeatTransferModeled()) Then
                         ParamInfo.Value = CStr(.Temperature)
@@ -1303,13 +1303,13 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctTankLiqSurfElev
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctTankLiqSurfElev)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JTank.LiquidElevation)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JTank.LiquidElevationUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JTank.LiquidElevation)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JTank.LiquidElevationUnits
 
             Case ChangeParamsEnum.prmJctTankLiqSurfType
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctTankLiqSurfType)
-                With JctObj.Item(ObjInfo.Index).JTank
+                With JctObj(ObjInfo.Index).JTank
                     ' Liquid surface type, bottom elevation and tank area are reported only in a
                     ' transient XTS analysis. Other analysis types get "N/A".
                     If (FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS) Then
@@ -1323,7 +1323,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctTankBottomElev
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctTankBottomElev)
-                With JctObj.Item(ObjInfo.Index).JTank
+                With JctObj(ObjInfo.Index).JTank
                     If (FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS) Then
                         ParamInfo.Value = CStr(.TankElevationBottom)
                         ParamInfo.ReturnUnits = .TankElevationBottomUnits
@@ -1336,7 +1336,7 @@ Partial Module ComponentData
 
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctTankArea)
-                With JctObj.Item(ObjInfo.Index).JTank
+                With JctObj(ObjInfo.Index).JTank
                     If (FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS) Then
                         ParamInfo.Value = CStr(.TankArea)
                         ParamInfo.ReturnUnits = .TankAreaUnits
@@ -1350,13 +1350,13 @@ Partial Module ComponentData
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctThreeWayValveOpenPercentage)
                 ' The three-way valve opening is returned for every configuration, with units
                 ' "None".
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JThreeWayValve.PctOpen)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JThreeWayValve.PctOpen)
                 ParamInfo.ReturnUnits = "None"
 
             Case ChangeParamsEnum.prmJctVlvLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctVlvLossValue)
-                With JctObj.Item(ObjInfo.Index).JValve
+                With JctObj(ObjInfo.Index).JValve
                     Select Case (.LossType)
                         ' No Else here either. Loss types other than coefficient, Fanno or Crane
                         ' leave Value and ReturnUnits as the caller passed them.
@@ -1369,8 +1369,8 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctVlvRestrictArea
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctVlvRestrictArea)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JValve.RestrictedArea)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JValve.RestrictedAreaUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JValve.RestrictedArea)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JValve.RestrictedAreaUnits
 
             Case ChangeParamsEnum.prmJctVlvOpenPercentage
                 ParamInfo.DataType = "Single"
@@ -1390,7 +1390,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctVlvBackPres
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctVlvBackPres)
-                With JctObj.Item(ObjInfo.Index).JValve
+                With JctObj(ObjInfo.Index).JValve
                     If (.ExitType) Then
                         ParamInfo.Value = CStr(.BackPressure)
                         ParamInfo.ReturnUnits = .BackPressureUnits
@@ -1402,7 +1402,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctVlvBackTemp
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctVlvBackTemp)
-                With JctObj.Item(ObjInfo.Index).JValve
+                With JctObj(ObjInfo.Index).JValve
                     ' Back temperature needs heat transfer to be modeled and a set ExitType. And
                     ' evaluates IsHeatTransferModeled even when ExitType is not set.
                     If (Output_Mod.IsHeatTransferModeled() And .ExitType) Then
@@ -1416,7 +1416,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctVlvXt
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctVlvXt)
-                With JctObj.Item(ObjInfo.Index).JValve
+                With JctObj(ObjInfo.Index).JValve
                     Select Case (.LossType)
                         ' Only coefficient and Crane loss types report XT. Any other loss type
                         ' leaves Value and ReturnUnits as passed in.
@@ -1429,7 +1429,7 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctVenturiLossValue
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctVenturiLossValue)
-                With JctObj.Item(ObjInfo.Index).JValve
+                With JctObj(ObjInfo.Index).JValve
                     Select Case (.LossType)
                         Case lossTypeEnum.lossCoefficient, lossTypeEnum.lossFanno
                             ParamInfo.Value = CStr(.LossValueUser)
@@ -1440,21 +1440,21 @@ Partial Module ComponentData
             Case ChangeParamsEnum.prmJctVenturiCdA
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctVenturiCdA)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JVenturi.RestrictedArea)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JVenturi.RestrictedAreaUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JVenturi.RestrictedArea)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JVenturi.RestrictedAreaUnits
 
             Case ChangeParamsEnum.prmJctVenturiFlowArea
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctVenturiFlowArea)
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JVenturi.FlowArea)
-                ParamInfo.ReturnUnits = JctObj.Item(ObjInfo.Index).JVenturi.FlowAreaUnits
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JVenturi.FlowArea)
+                ParamInfo.ReturnUnits = JctObj(ObjInfo.Index).JVenturi.FlowAreaUnits
 
             Case ChangeParamsEnum.prmJctPumpSpeed
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ChangeParamsEnum.prmJctPumpSpeed)
                 ' The returned value is 100 times the stored Speed, with units "None". A stored
                 ' 0.85 comes back as "85".
-                ParamInfo.Value = CStr(JctObj.Item(ObjInfo.Index).JPump.Speed * 100)
+                ParamInfo.Value = CStr(JctObj(ObjInfo.Index).JPump.Speed * 100)
                 ParamInfo.ReturnUnits = "None"
 
             Case Else

@@ -39,7 +39,7 @@ Partial Class ControlValve_Form
                             Return CommonControls.ValidateParameterMagnitude(TXT_Control, "Control Flow", 0F, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0F, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMinimum)
                         Else
                             If OPT_ControlType_Pressure.Checked Then
-                                Return ValidateSpecWinPressure(TXT_Control, CMB_ControlUnits, "Control Pressure")
+                                Return ValidateSpecWinPressure(TXT_Control, CMB_ControlUnits, "Control Pressure", True)
                             End If
                         End If
                     End Function
@@ -52,7 +52,7 @@ Partial Class ControlValve_Form
 
         ValidateInput(TXT_InitialPressure, New List(Of Func(Of String)) From {
                    Function() ValidateNumericInput(TXT_InitialPressure),
-                   Function() ValidateSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial pressure")
+                   Function() ValidateSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial pressure", OPT_InitialPressure_Pressure.Checked)
         }, TTP_InputInvalid)
 
         ValidateInput(TXT_InitialTemperature, New List(Of Func(Of String)) From {

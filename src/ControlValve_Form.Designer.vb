@@ -24,6 +24,7 @@ Partial Class ControlValve_Form
         CMB_EventSecondLocation_SecondEvent.BindEnd()
     End Sub
 
+    Private oe As Boolean
     'Form overrides dispose to clean up the component list.
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
         If Disposing Then

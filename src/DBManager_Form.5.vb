@@ -25,7 +25,7 @@ Partial Friend Class DBManager_Form
         With ComponentData.DatabaseObj(ComponentData.NumDatabases)
             Select Case .DBCategory
 
-                Case DatabaseObject.dbCategoryEnum.dbCategoryMain
+                Case DatabaseObject.dbCategoryEnum.dbcategoryEngineering
 
                     If .DBSourceType = DatabaseObject.dbSourceTypeEnum.dbsourcetypeAFTPipeMat Then
 
@@ -71,7 +71,7 @@ Partial Friend Class DBManager_Form
                     Next
 
                 Case DatabaseObject.dbCategoryEnum.dbCategorySub_Pressure,
-                         DatabaseObject.dbCategoryEnum.dbCategorySub_Cost
+                         DatabaseObject.dbCategoryEnum.dbcategoryCost
                     Select Case .DBSourceType
                         Case DatabaseObject.dbSourceTypeEnum.dbsourcetypeLocalUser
                             ' Pressure and cost sub-databases are placed under their parent file's
@@ -615,7 +615,7 @@ Partial Friend Class DBManager_Form
                 ' add an extra field.
                 ConnectString = "0"
                 ConnectString = ConnectString & "," & "Current Model"
-                ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbCategoryEnum.dbCategoryMain)
+                ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbCategoryEnum.dbcategoryEngineering)
                 ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbSourceTypeEnum.dbsourcetypeModelFile)
                 ConnectString = ConnectString & "," & "None"
                 Call TempSourceDBObj.ParseDBInfo(ConnectString, ProjectPathName, False)
@@ -641,7 +641,7 @@ Partial Friend Class DBManager_Form
                 TempSourceDBObj = New DatabaseObject
                 ConnectString = "0"
                 ConnectString = ConnectString & "," & EngDBDescription(SourceDBNum)
-                ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbCategoryEnum.dbCategoryMain)
+                ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbCategoryEnum.dbcategoryEngineering)
                 ConnectString = ConnectString & "," & CommonStrings.ToSTR(EngDBSourceType(SourceDBNum))
                 ConnectString = ConnectString & "," & "None"
                 Call TempSourceDBObj.ParseDBInfo(ConnectString, EngDBFilename(SourceDBNum), False)
@@ -693,7 +693,7 @@ Partial Friend Class DBManager_Form
 
         ConnectString = "0"
         ConnectString = ConnectString & "," & Me.LBL_TargetDBTitle.Text.Trim
-        ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbCategoryEnum.dbCategoryMain)
+        ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbCategoryEnum.dbcategoryEngineering)
         ConnectString = ConnectString & "," & CommonStrings.ToSTR(DatabaseObject.dbSourceTypeEnum.dbsourcetypeLocalUser)
         ConnectString = ConnectString & "," & "None"
         Call TempTargetDBObj.ParseDBInfo(ConnectString, (LBL_TargetDBFileName.Text), False)

@@ -89,7 +89,7 @@ Partial Friend Class DBManager_Form
 			Next i
 			
 			'Check for licensing of Means Cost Database
-			If NClicks = DatabaseObject.dbcategoryEnum.dbcategoryMeans And Not MeansCostDataAvailable Then
+			If NClicks = DatabaseObject.dbcategoryEnum.dbcategoryMeansCostData And Not MeansCostDataAvailable Then
 				Title = "You cannot connect to a Means Cost Database beacuse you do not have a valid license for it."
 				VBStyle = MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly
 				Call ShowMessage(Title, MsgBoxStyle.OkOnly, VBStyle, Me)
@@ -138,7 +138,7 @@ Partial Friend Class DBManager_Form
 			NDB = NumEnergyCostDBs
 			For i = 1 To NDB
 				If NewDBName = EnergyDBDescription(i) Then
-					NClicks = DatabaseObject.dbcategoryEnum.dbcategoryEnergy
+					NClicks = DatabaseObject.dbcategoryEnum.dbcategoryEnergyCost
 					Index = i
 					Line = "0"
 					Line = Line & "," & EnergyDBDescription(i)
@@ -158,13 +158,13 @@ Partial Friend Class DBManager_Form
 			
 			If NewDBName = "Kbase Cost Information" Then
 				
-				NClicks = DatabaseObject.dbcategoryEnum.dbcategoryKbase
+				NClicks = DatabaseObject.dbcategoryEnum.dbcategoryKBaseCostData
 				' Index -1 marks the Kbase entry, but only a positive Index is connected below, so
 				' this entry is built and then not passed to SetNewConnectedDB.
 				Index = -1
 				Line = "0"
 				Line = Line & "," & "Kbase Cost Information"
-				Line = Line & "," & ToSTR(DatabaseObject.dbcategoryEnum.dbcategoryKbase)
+				Line = Line & "," & ToSTR(DatabaseObject.dbcategoryEnum.dbcategoryKBaseCostData)
 				Line = Line & "," & ToSTR(DatabaseObject.dbsourcetypeEnum.dbsourcetypeLastResult)
 				Line = Line & ",None" 'don't need link info
 				

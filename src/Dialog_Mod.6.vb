@@ -349,7 +349,7 @@ Partial Module Dialog_Mod
         Dim writeString As String
         ' Only categories from addlossCatElbow through addLossCatPipelineVaporization are written.
         ' A category outside that range would not be saved.
-        For addlosscat = FittingLossItem.addlossCatEnum.addlossCatElbow To FittingLossItem.addlossCatEnum.addLossCatPipelineVaporization
+        For addlosscat = FittingLossItem.addlossCatEnum.addlossCatElbow To FittingLossItem.addlossCatEnum.addlossCatMax
             ' Each line is the category's text followed by " = " and its favorites string.
             writeString = AddLossMgr.GetAddLossCatText(addlosscat, 0)
             writeString = writeString & " = " & (AddLossMgr.Item(addlosscat).BuildFavoriteString)

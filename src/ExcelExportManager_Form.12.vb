@@ -28,7 +28,7 @@ Partial Friend Class ExcelExportManager_Form
             ' RowData holds the ExportItemID that LoadSavedExportItems put on the row.
             NewExportItem.ExportItemID = GRD_ExportObjs.RowData(GridRow)
             NewExportItem.ExportType = GetGridCellDataInteger(GRD_ExportObjs, GridRow, grdExportObjsColEnum.grdExportObjsColExportType)
-            NewExportItem.SourceObjectType = GetGridCellDataInteger(GRD_ExportObjs, GridRow, grdExportObjsColEnum.grdExportObjsColExportSourceType)
+            NewExportItem.SourceObjectType = GetGridCellDataInteger(GRD_ExportObjs, GridRow, grdExportObjsColEnum.grdExportObjsColSource)
             NewExportItem.ObjectText = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColObject)
             NewExportItem.ObjectTag = GetGridCellDataInteger(GRD_ExportObjs, GridRow, grdExportObjsColEnum.grdExportObjsColObject)
             NewExportItem.GraphListName = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColObject)
@@ -120,9 +120,9 @@ Partial Friend Class ExcelExportManager_Form
 
             End If
 
-            NewExportItem.SheetName = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColSheetName)
-            NewExportItem.StartCell = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColStartCell)
-            NewExportItem.EndCell = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColEndCell)
+            NewExportItem.SheetName = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColExcelSheet)
+            NewExportItem.StartCell = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColExcelStartCell)
+            NewExportItem.EndCell = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColexcelEndCell)
             NewExportItem.ExcelHeader = GetCheckboxCellBool(GridRow, grdExportObjsColEnum.grdExportObjsColExcelHeader)
             NewExportItem.ExcelUnits = GetCheckboxCellBool(GridRow, grdExportObjsColEnum.grdExportObjsColExcelUnits)
             NewExportItem.ExcelComments = GetCheckboxCellBool(GridRow, grdExportObjsColEnum.grdExportObjsColExcelComments)

@@ -260,16 +260,16 @@ Partial Friend Class ExcelExportManager_Form
         GRD_ExportObjs.Cell(CellPropertySettings.flexcpText, nthRow, grdExportObjsColEnum.grdExportObjsColExcelSheet) = SheetNameToUse
         GRD_ExportObjs.Cell(CellPropertySettings.flexcpText, nthRow, grdExportObjsColEnum.grdExportObjsColExcelStartCell) = DetermineStartCell(nthRow)
 
-        GRD_ExportObjs.Cell(CellPropertySettings.flexcpChecked, nthRow, grdExportObjsColEnum.grdExportObjsColIncludeColumnHdg) = CheckEnum.Checked
-        SetGridCellDataInteger(GRD_ExportObjs, True, nthRow, grdExportObjsColEnum.grdExportObjsColIncludeColumnHdg)
+        GRD_ExportObjs.Cell(CellPropertySettings.flexcpChecked, nthRow, grdExportObjsColEnum.grdExportObjsColExcelHeader) = CheckEnum.Checked
+        SetGridCellDataInteger(GRD_ExportObjs, True, nthRow, grdExportObjsColEnum.grdExportObjsColExcelHeader)
         GRD_ExportObjs.Cell(CellPropertySettings.flexcpChecked, nthRow, grdExportObjsColEnum.grdExportObjsColIncludeRowHdg) = CheckEnum.Checked
         SetGridCellDataInteger(GRD_ExportObjs, True, nthRow, grdExportObjsColEnum.grdExportObjsColIncludeRowHdg)
-        GRD_ExportObjs.Cell(CellPropertySettings.flexcpChecked, nthRow, grdExportObjsColEnum.grdExportObjsColIncludeUnits) = CheckEnum.Unchecked
-        SetGridCellDataInteger(GRD_ExportObjs, False, nthRow, grdExportObjsColEnum.grdExportObjsColIncludeUnits)
+        GRD_ExportObjs.Cell(CellPropertySettings.flexcpChecked, nthRow, grdExportObjsColEnum.grdExportObjsColExcelUnits) = CheckEnum.Unchecked
+        SetGridCellDataInteger(GRD_ExportObjs, False, nthRow, grdExportObjsColEnum.grdExportObjsColExcelUnits)
 
         ' Align the new check boxes
-        GRD_ExportObjs.Cell(CellPropertySettings.flexcpPictureAlignment, nthRow, grdExportObjsColEnum.grdExportObjsColIncludeColumnHdg,
-                            nthRow, grdExportObjsColEnum.grdExportObjsColIncludeUnits) = PictureAlignmentSettings.flexPicAlignRightCenter
+        GRD_ExportObjs.Cell(CellPropertySettings.flexcpPictureAlignment, nthRow, grdExportObjsColEnum.grdExportObjsColExcelHeader,
+                            nthRow, grdExportObjsColEnum.grdExportObjsColExcelUnits) = PictureAlignmentSettings.flexPicAlignRightCenter
 
         ' The end cell is derived from the start cell, so it must be set after it. It is shaded
         ' gray because it is computed.

@@ -43,7 +43,7 @@ Partial Friend Class ExcelExportManager_Form
 
         ' The object number picks the sizing rule. Any number not listed uses the generic layouts
         ' in Case Else.
-        Dim ExportedObject As Integer = GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColObjNo)
+        Dim ExportedObject As Integer = GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColObject)
 
         Select Case ExportedObject
 
@@ -187,7 +187,7 @@ Partial Friend Class ExcelExportManager_Form
 
                 If ComponentData.OutputData.IsThereOutput Then
                     ' One is added to the count from ActualPipeResultsSegments, so 10 gives 11.
-                    numsegs = ActualPipeResultsSegments(PipeIndexFromTag(GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColObjTag))) + 1
+                    numsegs = ActualPipeResultsSegments(PipeIndexFromTag(GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColObject))) + 1
                 Else
                     Select Case ComponentData.SolutionData.SolutionMethod
 
@@ -202,7 +202,7 @@ Partial Friend Class ExcelExportManager_Form
                                 ' This is the pipe length in feet divided by the segment length,
                                 ' rounded by NearLong. A 984 ft pipe with 49.2 ft segments gives
                                 ' 20.
-                                numsegs = NearLong(PipeObj(PipeIndexFromTag(GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColObjTag))).LengthTotalFeet / ConvertFactor, True)
+                                numsegs = NearLong(PipeObj(PipeIndexFromTag(GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColObject))).LengthTotalFeet / ConvertFactor, True)
                             Else
                                 ' Without length units, LengthSegments is used as a segment count
                                 ' and one is added, so 10 gives 11.
@@ -401,7 +401,7 @@ Partial Friend Class ExcelExportManager_Form
 
                 ' A tag of -99999 marks a row with no force summary behind it. Its end cell is the
                 ' start cell.
-                If GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColObjTag) <> -99999 Then
+                If GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColObject) <> -99999 Then
 
                     Select Case GetGridCellDataInteger(GRD_ExportObjs, CurrentGridRow, grdExportObjsColEnum.grdExportObjsColOrientation)
 

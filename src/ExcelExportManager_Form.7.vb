@@ -78,7 +78,7 @@ Partial Class ExcelExportManager_Form
                 LangString = LanguageObj.GetLangString(LangGroupEnum.langgroupTANK_INFO, "Compressor/Fan Summary")
                 ' The summary key is objtypePumpSummary, but the count that decides the star is
                 ' taken on objtypePumpSyst components.
-                If ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypePumpSyst) > 0 Then
+                If ComponentData.NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0 Then
                     SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypePumpSummary, LangString)
                 Else
                     SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypePumpSummary, LangString & "*")
@@ -87,7 +87,7 @@ Partial Class ExcelExportManager_Form
                 LangString = LanguageObj.GetLangString(LangGroupEnum.langgroupVALVE_INFO, "Valve Summary")
                 ' The six valve component counts are added together, so one valve of any of these
                 ' types is enough to drop the star.
-                If ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvVariableOrifice) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeControlValve) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeCheckValve) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvHeadLoss) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypePrincipalFlowCV) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvOrifice) > 0 Then
+                If ComponentData.NumberOfComponentTypes(JunctionTypeEnum.VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvHeadLoss) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypePrincipalFlowCV) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvOrifice) > 0 Then
                     SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeValveSummary, LangString)
                 Else
                     SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeValveSummary, LangString & "*")
@@ -95,7 +95,7 @@ Partial Class ExcelExportManager_Form
 
                 LangString = LanguageObj.GetLangString(LangGroupEnum.langgroupHEX_INFO, "Heat Exchanger Summary")
                 ' Only objtypeHexFixedEff components are counted here.
-                If ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeHexFixedEff) > 0 Then
+                If ComponentData.NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH) > 0 Then
                     SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeHexSummary, LangString)
                 Else
                     SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeHexSummary, LangString & "*")
@@ -144,21 +144,21 @@ Partial Class ExcelExportManager_Form
                     End If
 
                     LangString = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Pump Transient")
-                    If ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypePumpSyst) > 0 Then
+                    If ComponentData.NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0 Then
                         SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypePumpTransient, LangString)
                     Else
                         SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypePumpTransient, LangString & "*")
                     End If
 
                     LangString = LanguageObj.GetLangString(LangGroupEnum.langgroupVALVE_INFO, "Valve Transient")
-                    If ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvVariableOrifice) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeControlValve) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeCheckValve) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvHeadLoss) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypePrincipalFlowCV) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvOrifice) > 0 Then
+                    If ComponentData.NumberOfComponentTypes(JunctionTypeEnum.VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvHeadLoss) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypePrincipalFlowCV) + ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeSSValvOrifice) > 0 Then
                         SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeValveTransient, LangString)
                     Else
                         SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeValveTransient, LangString & "*")
                     End If
 
                     LangString = LanguageObj.GetLangString(LangGroupEnum.langgroupHEX_INFO, "Heat Exchanger Transient")
-                    If ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeHexFixedEff) > 0 Then
+                    If ComponentData.NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH) > 0 Then
                         SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeHexTransient, LangString)
                     Else
                         SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeHexTransient, LangString & "*")

@@ -155,7 +155,7 @@ Partial Friend Class ExcelExportManager_Form
                     Case Else
                         ' Any of general tags 1 to 29 identifies a junction output grid.
                         For Rewire = 1 To 29
-                            If FORMOutput.GridTags(Rewire) = QuickGrid.Tag Then
+                            If FORMOutput.GridTagJctAll(Rewire) = QuickGrid.Tag Then
                                 SourceObjectType = objtypesEnum.objtypeJct
                                 Exit For
                             End If

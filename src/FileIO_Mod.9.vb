@@ -128,7 +128,7 @@ Partial Module FileIO_Mod
         Dim LineString As String
         ' The loop covers every value from Elbow to User inclusive. Each line's key is the
         ' category text from GetAddLossCatText, so changing that text changes which line is read.
-        For FittingType As FittingLossItem.addlossCatEnum = FittingLossItem.addlossCatEnum.addlossCatElbow To FittingLossItem.addlossCatEnum.addlossCatUser
+        For FittingType As FittingLossItem.addlossCatEnum = FittingLossItem.addlossCatEnum.addlossCatElbow To FittingLossItem.addlossCatEnum.addlossCatMax
             LineString = ComponentData.AddLossMgr.GetAddLossCatText(FittingType)
             GetInputLine(LineString, ct, RdngText, ErrLocation)
             If ct = 0 And AllRequired Then Exit Sub

@@ -756,7 +756,7 @@ Friend Class GSCGoal
             Case PIPE_OBJECT
                 Select Case ParameterType
                     Case 0, 1, 2, 9, 10, 11, 12, 19, 22
-                        If PipeObj(ObjectIndex).SpecialCondition = GlobalDeclarations.SPECIAL_CLOSED Or Not String.IsNullOrEmpty(PipeObj(ObjectIndex).PipeClosedBy) Then
+                        If PipeObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_CLOSED Or Not String.IsNullOrEmpty(PipeObj(ObjectIndex).PipeClosedBy) Then
                             IsValid = False
                             ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " but it is closed and has no flow."
                         End If
@@ -764,7 +764,7 @@ Friend Class GSCGoal
                         If Not IsHeatTransferModeled() Then
                             IsValid = False
                             ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " but heat transfer is not being modeled."
-                        ElseIf PipeObj(ObjectIndex).SpecialCondition = GlobalDeclarations.SPECIAL_CLOSED Or Not String.IsNullOrEmpty(PipeObj(ObjectIndex).PipeClosedBy) Then
+                        ElseIf PipeObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_CLOSED Or Not String.IsNullOrEmpty(PipeObj(ObjectIndex).PipeClosedBy) Then
                             IsValid = False
                             ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " but is closed and has no flow."
                         End If
@@ -775,7 +775,7 @@ Friend Class GSCGoal
                         ElseIf PipeObj(ObjectIndex).HeatTransferModel <> HT.Convection And PipeObj(ObjectIndex).HeatTransferModel <> HT.Convection_HeatFlux And PipeObj(ObjectIndex).HeatTransferModel <> HT.Convection_HeatTrace And PipeObj(ObjectIndex).HeatTransferModel <> HT.BuriedPipe Then
                             IsValid = False
                             ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " and it's heat transfer model must be Convective but it's not."
-                        ElseIf PipeObj(ObjectIndex).SpecialCondition = GlobalDeclarations.SPECIAL_CLOSED Or Not String.IsNullOrEmpty(PipeObj(ObjectIndex).PipeClosedBy) Then
+                        ElseIf PipeObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_CLOSED Or Not String.IsNullOrEmpty(PipeObj(ObjectIndex).PipeClosedBy) Then
                             IsValid = False
                             ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " but is closed and has no flow."
                         End If
@@ -805,33 +805,33 @@ Friend Class GSCGoal
                 With JctObj(ObjectIndex).JControlValve
                     Select Case ParameterType
                         Case 0, 1   'flow
-                            If JctObj(ObjectIndex).SpecialCondition = GlobalDeclarations.SPECIAL_CLOSED Then
+                            If JctObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_CLOSED Then
                                 IsValid = False
                                 ErrorText = "has a closed special condition."
-                            ElseIf .ValveType = GlobalDeclarations.FCV And JctObj(ObjectIndex).SpecialCondition = GlobalDeclarations.NOSPECIALCONDITION Then    'no more input dP or Q for FCV
+                            ElseIf .ValveType = GlobalDeclarations.FCV And JctObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_NONE Then    'no more input dP or Q for FCV
                                 IsValid = False
                                 ErrorText = "has a goal for flow while the valve itself is a flow control valve."
                                 ErrorText = ErrorText & " This type of goal only works with pressure control valves."
                             End If
                         Case 2, 3   'input delta P or delta H instead
-                            If (.ValveType = GlobalDeclarations.PMCV Or .ValveType = GlobalDeclarations.PBV) And JctObj(ObjectIndex).SpecialCondition = GlobalDeclarations.NOSPECIALCONDITION Then
+                            If (.ValveType = GlobalDeclarations.PMCV Or .ValveType = GlobalDeclarations.PBV) And JctObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_NONE Then
                                 IsValid = False
                                 ErrorText = "has a goal for pressure/head while the valve itself is a pressure control valve."
                                 ErrorText = ErrorText & " This type of goal only works with pressure drop or flow control valves."
                             End If
                         Case 6   'input PDC ValveType instead
-                            If .ValveType = GlobalDeclarations.PDC And JctObj(ObjectIndex).SpecialCondition = GlobalDeclarations.NOSPECIALCONDITION Then
+                            If .ValveType = PDCV And JctObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_NONE Then
                                 IsValid = False
                                 ErrorText = "has a goal for pressure/head loss while the valve itself is a pressure drop control valve."
                                 ErrorText = ErrorText & " This type of goal only works with non-pressure drop control valves."
                             End If
                         Case 8   'valve Cv
-                            If JctObj(ObjectIndex).SpecialCondition <> GlobalDeclarations.SPECIAL_NORMAL Then
+                            If JctObj(ObjectIndex).SpecialCondition <> SpecCondEnum.SPECIAL_NONE Then
                                 IsValid = False
                                 ErrorText = "has a goal for valve Cv but also has a special condition."
                             End If
                         Case 11   'valve Kv
-                            If JctObj(ObjectIndex).SpecialCondition <> GlobalDeclarations.SPECIAL_NORMAL Then
+                            If JctObj(ObjectIndex).SpecialCondition <> SpecCondEnum.SPECIAL_NONE Then
                                 IsValid = False
                                 ErrorText = "has a goal for valve Kv but also has a special condition."
                             End If
@@ -844,7 +844,7 @@ Friend Class GSCGoal
                             If Not IsHeatTransferModeled() Then
                                 IsValid = False
                                 ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " but heat transfer is not being modeled."
-                            ElseIf JctObj(ObjectIndex).SpecialCondition = GlobalDeclarations.SPECIAL_CLOSED Or Not String.IsNullOrEmpty(JctObj(ObjectIndex).JctClosedBy) Then
+                            ElseIf JctObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_CLOSED Or Not String.IsNullOrEmpty(JctObj(ObjectIndex).JctClosedBy) Then
                                 IsValid = False
                                 ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " but is closed and has no flow."
                             End If
@@ -863,7 +863,7 @@ Friend Class GSCGoal
                             If Not IsHeatTransferModeled() Then
                                 IsValid = False
                                 ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " but heat transfer is not being modeled."
-                            ElseIf .HexType = GlobalDeclarations.ASSIGNEDHEATRATE Then
+                            ElseIf .HexType = HexEnum.HexHeatInConstant Then
                                 IsValid = False
                                 ErrorText = "has a goal for heat rate but is an assigned heat rate heat exchanger."
                                 ErrorText = ErrorText & " This type of goal only works on non-assigned heat rate heat exchangers."
@@ -872,7 +872,7 @@ Friend Class GSCGoal
                             If Not IsHeatTransferModeled() Then
                                 IsValid = False
                                 ErrorText = "has a goal for " & GetGSCGoalText(ObjectType, ParameterType) & " but heat transfer is not being modeled."
-                            ElseIf (.HexType = GlobalDeclarations.CONTROLLEDDISCHARGETEMP Or .HexType = ecHeatExchangerTypeEnum.FiredPipeline) And Object1Location = 2 And Not Differential Then 'outlet temp
+                            ElseIf (.HexType = HexEnum.HexControlledDischargeTempStatic Or .HexType = ecHeatExchangerTypeEnum.FiredPipeline) And Object1Location = 2 And Not Differential Then 'outlet temp
                                 'no more input of outlet temp as such
                                 IsValid = False
                                 ErrorText = "has a goal for outlet temperature while the heat exchanger itself is a controlled discharge temperature."
@@ -880,7 +880,7 @@ Friend Class GSCGoal
                             End If
                             ' If the outlet temperature check above also failed, ErrorText now
                             ' holds only the message from this check.
-                            If .HexType = GlobalDeclarations.FIXEDTEMPRISE And Differential Then
+                            If .HexType = HexEnum.HexTemperatureStagRise And Differential Then
                                 'only check these if same object involved. If different objects then have to leave
                                 'problems for runtime
                                 If Object1Tag = Object2Tag And Object1Location <> Object2Location Then
@@ -892,7 +892,7 @@ Friend Class GSCGoal
                                     ErrorText = ErrorText & " This type of goal only works with heat exchangers that are not fixed temperature rise types."
                                 End If
                             End If
-                            If .HexType = GlobalDeclarations.ASSIGNEDENTHALPYRISE And Differential Then
+                            If .HexType = HexEnum.HexEnthalpyStagRise And Differential Then
                                 'only check these if same object involved. If different objects then have to leave
                                 'problems for runtime
                                 If Object1Tag = Object2Tag And Object1Location <> Object2Location Then
@@ -961,7 +961,7 @@ Friend Class GSCGoal
                 With JctObj(ObjectIndex).JSpray
                     Select Case ParameterType
                         Case 0, 1   'flow
-                            If JctObj(ObjectIndex).SpecialCondition = GlobalDeclarations.SPECIAL_CLOSED Then
+                            If JctObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_CLOSED Then
                                 IsValid = False
                                 ErrorText = "has a goal for flow but is closed."
                             End If

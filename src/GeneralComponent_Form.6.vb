@@ -45,7 +45,7 @@ Partial Friend Class GeneralComponent_Form
         ValidateInput(TXT_Loss, New List(Of Func(Of String)) From {
             Function() ValidateRequiredInput(TXT_Loss),
             Function() ValidateNumericInput(TXT_Loss),
-            Function() ValidateParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo)
+            Function() ValidateParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)
             }, TTP_InputInvalid)
 
         ValidateInput(TXT_Elevation, New List(Of Func(Of String)) From {
@@ -74,7 +74,7 @@ Partial Friend Class GeneralComponent_Form
 
         ValidateInput(TXT_DesignFactorJct, New List(Of Func(Of String)) From {
             Function() ValidateNumericInput(TXT_DesignFactorJct),
-            Function() ValidateParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan)
+            Function() ValidateParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)
             }, TTP_InputInvalid)
 
         ' EnabledChanged is handled too, so disabling the base area field re-runs this check and
@@ -82,12 +82,12 @@ Partial Friend Class GeneralComponent_Form
         ValidateInput(TXT_UserBaseArea, New List(Of Func(Of String)) From {
             Function() If(TXT_UserBaseArea.Enabled = False, Nothing, ValidateRequiredInput(TXT_UserBaseArea)),
             Function() ValidateNumericInput(TXT_UserBaseArea),
-            Function() ValidateParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan)
+            Function() ValidateParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)
             }, TTP_InputInvalid)
 
         ValidateInput(TXT_RestrictedArea, New List(Of Func(Of String)) From {
             Function() ValidateNumericInput(TXT_RestrictedArea),
-            Function() ValidateParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.magnitudeGreaterThan)
+            Function() ValidateParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)
             }, TTP_InputInvalid)
 
     End Sub

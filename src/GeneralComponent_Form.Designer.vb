@@ -11,6 +11,7 @@ Partial Class GeneralComponent_Form
 
     End Sub
 
+    Private rf As Boolean
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

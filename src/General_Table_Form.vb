@@ -97,7 +97,7 @@ Friend Class General_Table_Form
             Call SetGridMaxRows(GRD_Data, FirstDataRowOffset + 1)
 
             .set_TextMatrix(0, 0, "Data" & vbCrLf & "Point")
-            .set_TextMatrix(0, 1, "Time" & vbCrLf & "(" & ParameterData.PreferredUnits(Units_Mod.UnitFamilyEnum.ufTime) & ")")
+            .set_TextMatrix(0, 1, "Time" & vbCrLf & "(" & ParameterData.PreferredUnits(TIME_UNITS) & ")")
             .set_TextMatrix(0, 2, "g's")
 
             For I = FirstDataRowOffset + 1 To .Rows - 1

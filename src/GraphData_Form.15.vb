@@ -194,7 +194,7 @@ Partial Friend Class GraphData_Form
             If cmb_SystemXUnits.SelectedIndex >= 0 Then
                 FlowUnits = cmb_SystemXUnits.RENVEVIAListSelectedNameText
             Else
-                FlowUnits = ComponentData.ParameterData.PreferredUnits(Units_Mod.eParameter.Flow)
+                FlowUnits = ComponentData.ParameterData.PreferredUnits(VOLFLOWRATE_UNITS)
             End If
             GetJctOutputVars(Q, 29, FlowUnits, index, True, -1, False, 3, True)
             ' Narrowed to Single before formatting.
@@ -300,7 +300,7 @@ Partial Friend Class GraphData_Form
             If cmb_SystemXUnits.SelectedIndex >= 0 Then
                 FlowUnits = cmb_SystemXUnits.RENVEVIAListSelectedNameText
             Else
-                FlowUnits = ComponentData.ParameterData.PreferredUnits(Units_Mod.eParameter.Flow)
+                FlowUnits = ComponentData.ParameterData.PreferredUnits(VOLFLOWRATE_UNITS)
             End If
             SolveMod.GetJctOutputVars(Q, 29, FlowUnits, index, True, -1, False, 3, True)
             Dim Flow As Single = Q(index)
@@ -603,10 +603,10 @@ Partial Friend Class GraphData_Form
         'adjust for WH
         If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH Then chk_GradelineDesignAlerts.Enabled = True
         'Bug 28882 profile animation units
-        LoadUnitsInCombo(cmb_ProfileAnimationTimeUnits, Units_Mod.eParameter.ElapsedTime)
+        LoadUnitsInCombo(cmb_ProfileAnimationTimeUnits, TIME_UNITS)
         cmb_ProfileAnimationTimeUnits.RENVEVIAListSetSelectedItem(ComponentData.TransientControl.TimeUnits, True)
 
-        LoadUnitsInCombo(cmb_GradelineAnimationTimeUnits, Units_Mod.eParameter.ElapsedTime)
+        LoadUnitsInCombo(cmb_GradelineAnimationTimeUnits, TIME_UNITS)
         cmb_GradelineAnimationTimeUnits.RENVEVIAListSetSelectedItem(ComponentData.TransientControl.TimeUnits, True)
 
         tab_Specs.TabPages(10).PageVisible = False

@@ -446,7 +446,7 @@ Partial Class GraphList_Form
                 tb.Text = "<New Folder>"
                 ' The separator is drawn only when folder entries come before it.
                 If FORMMenus.tb_gr_MovetoGroup.CommandLinks.Count > 0 Then tb.Delimiter = True
-                AddHandler tb.ItemClick, AddressOf bhr
+                AddHandler tb.ItemClick, AddressOf menuNewGroup
                 FORMMenus.tb_gr_MovetoGroup.CommandLinks.Add(tb)
             End If
         End If

@@ -60,13 +60,13 @@ Partial Friend Class HeatExchanger
                     Case GlobalDeclarations.LossTypeEnum.kVariable, GlobalDeclarations.LossTypeEnum.ResistanceCurve
                         If FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VOLFLOW Then
                             ClipSB.Append(vbTab & "Vol. Flow Rate")
-                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.VolumetricFlow, FlowUnits).Trim)
+                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(VOLFLOWRATE_UNITS, FlowUnits).Trim)
                         ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_MASSFLOW Then
                             ClipSB.Append(vbTab & "Mass Flow Rate")
-                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.MassFlowRate, FlowUnits).Trim)
+                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(MASSFLOWRATE_UNITS, FlowUnits).Trim)
                         ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VELOCITY Then
                             ClipSB.Append(vbTab & "Velocity")
-                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Velocity, FlowUnits).Trim)
+                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(VELOCITY_UNITS, FlowUnits).Trim)
                         ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_REYNOLDS Then
                             ClipSB.Append(vbTab & "Reynolds No." & vbTab & "None")
                         End If
@@ -79,10 +79,10 @@ Partial Friend Class HeatExchanger
                             ' PressureType is shown as a pressure.
                             If PressureType = GlobalDeclarations.PressType.HeadLoss Then
                                 ClipSB.Append(vbTab & "Head Loss")
-                                ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Length, PressureUnits).Trim)
+                                ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(LENGTH_UNITS, PressureUnits).Trim)
                             Else
                                 ClipSB.Append(vbTab & "Pressure Loss")
-                                ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Pressure, PressureUnits).Trim)
+                                ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(PRESSURE_UNITS, PressureUnits).Trim)
                             End If
                         End If
                 End Select
@@ -124,7 +124,7 @@ Partial Friend Class HeatExchanger
                 If HexType = GlobalDeclarations.HexEnum.Type1_ExtBoiling_GapControlled Then
                     If CommonStrings.UnitsExist(HeatRateUnits) Then
                         ClipSB.Append(vbTab & CommonStrings.ToSTR(HeatRate))
-                        ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.HEATFLOW, HeatRateUnits).Trim)
+                        ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(HEATRATE_UNITS, HeatRateUnits).Trim)
                     Else
                         ClipSB.Append(vbTab & vbTab)
                     End If
@@ -138,7 +138,7 @@ Partial Friend Class HeatExchanger
                     Case GlobalDeclarations.HexEnum.Type8_HeatingGaseous2_IncBoiling, GlobalDeclarations.HexEnum.Type9_CoolingGase_IncB_IncCondens
                         If CommonStrings.UnitsExist(HeatRateUnits) Then
                             ClipSB.Append(vbTab & CommonStrings.ToSTR(HeatRate))
-                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Temperature, HeatRateUnits).Trim)
+                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(TEMPERATURE_UNITS, HeatRateUnits).Trim)
                         Else
                             ClipSB.Append(vbTab & vbTab)
                         End If
@@ -150,28 +150,28 @@ Partial Friend Class HeatExchanger
                 ' cells keep the column width.
                 If CommonStrings.UnitsExist(SecondFlowRateUnits) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(SecondFlowRate))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.MassFlowRate, SecondFlowRateUnits).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(MASSFLOWRATE_UNITS, SecondFlowRateUnits).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case JunctionCommon.JncParamPos.HT_SPECIFIC_HEAT
                 If CommonStrings.UnitsExist(SecondSpecificHeatUnits) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(SecondSpecificHeat))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Specific_Heat, SecondSpecificHeatUnits).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(SPECIFICHEAT_UNITS, SecondSpecificHeatUnits).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case JunctionCommon.JncParamPos.HT_INLET_TEMP
                 If CommonStrings.UnitsExist(SecondInletTempUnits) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(SecondInletTemp))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Temperature, SecondInletTempUnits).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(TEMPERATURE_UNITS, SecondInletTempUnits).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case JunctionCommon.JncParamPos.HT_SURFACE_AREA
                 If CommonStrings.UnitsExist(SecondAreaUnits) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(SecondArea))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Area, SecondAreaUnits).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(AREA_UNITS, SecondAreaUnits).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
@@ -181,7 +181,7 @@ Partial Friend Class HeatExchanger
                     Case OverallUMode.Constant
                         If CommonStrings.UnitsExist(SecondConvCoefficientUnits) Then
                             ClipSB.Append(vbTab & CommonStrings.ToSTR(SecondConvCoefficient))
-                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Heat_Conductivity, SecondConvCoefficientUnits).Trim)
+                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(CONDUCTIVITY_UNITS, SecondConvCoefficientUnits).Trim)
                         Else
                             ClipSB.Append(vbTab & vbTab)
                         End If
@@ -195,7 +195,7 @@ Partial Friend Class HeatExchanger
                         Else
                             If CommonStrings.UnitsExist(SecondConvCoefficientUnits) Then
                                 ClipSB.Append(vbTab & CommonStrings.ToSTR(SecondConvCoefficient))
-                                ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Heat_Conductivity, SecondConvCoefficientUnits).Trim)
+                                ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(CONDUCTIVITY_UNITS, SecondConvCoefficientUnits).Trim)
                             Else
                                 ClipSB.Append(vbTab & vbTab)
                             End If
@@ -218,9 +218,9 @@ Partial Friend Class HeatExchanger
                     Case GlobalDeclarations.ReturnAreaOptionEnum.DnPipe
                         ClipSB.Append(vbTab & "Downstream Pipe" & vbTab)
                     Case GlobalDeclarations.ReturnAreaOptionEnum.UserConstantArea
-                        ClipSB.Append(vbTab & CommonStrings.ToSTR(mvarBaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Area, mvarBaseAreaUnits).Trim)
+                        ClipSB.Append(vbTab & CommonStrings.ToSTR(mvarBaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(AREA_UNITS, mvarBaseAreaUnits).Trim)
                     Case GlobalDeclarations.ReturnAreaOptionEnum.NoReturn
-                        ClipSB.Append(vbTab & CommonStrings.ToSTR(mvarBaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Area, mvarBaseAreaUnits).Trim)
+                        ClipSB.Append(vbTab & CommonStrings.ToSTR(mvarBaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(AREA_UNITS, mvarBaseAreaUnits).Trim)
                 End Select
             Case JunctionCommon.JncParamPos.HT_OPTIMIZATION_FLAG_RUN
                 ' Only 5, 3 and 2 have names. Any other value, including 0, 1 and 4, shows "None".
@@ -252,7 +252,7 @@ Partial Friend Class HeatExchanger
                     Case 10
                         If CommonStrings.UnitsExist(HeatRateUnits) Then
                             ClipSB.Append(vbTab & CommonStrings.ToSTR(HeatRate))
-                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Temperature, HeatRateUnits).Trim)
+                            ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(TEMPERATURE_UNITS, HeatRateUnits).Trim)
                         Else
                             ClipSB.Append(vbTab & vbTab)
                         End If
@@ -292,7 +292,7 @@ Partial Friend Class HeatExchanger
                     Case GlobalDeclarations.refdensityEnum.WaterAtSTP
                         ClipSB.Append(vbTab & "Water @STP" & vbTab)
                     Case GlobalDeclarations.refdensityEnum.UserSpecified
-                        ClipSB.Append(vbTab & RefDensityUserValue.ToString() & vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Density, RefDensityUserUnits))
+                        ClipSB.Append(vbTab & RefDensityUserValue.ToString() & vbTab & Units_Mod.GetCustomDisplayUnit(DENSITY_UNITS, RefDensityUserUnits))
                 End Select
             Case JunctionCommon.JncParamPos.HT_ATMOS_HEATTRANS_VARY
                 ' When transient features are hidden, this and the other transient parameters add
@@ -384,35 +384,35 @@ Partial Friend Class HeatExchanger
             Case JunctionCommon.JncParamPos.HT_METAL_CONDUCTIVITY
                 If CommonStrings.UnitsExist(MetalConductivityUnits) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(MetalConductivity))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.ThermConductivity, MetalConductivityUnits).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(CONDUCTIVITY_UNITS, MetalConductivityUnits).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case JunctionCommon.JncParamPos.HT_METAL_THICKNESS
                 If CommonStrings.UnitsExist(MetalThicknessUnits) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(MetalThickness))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Length, MetalThicknessUnits).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(LENGTH_UNITS, MetalThicknessUnits).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case JunctionCommon.JncParamPos.HT_CONVECT_COEFF_REF_FLOW
                 If CommonStrings.UnitsExist(ConvectionCoeffUnits_Ref) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(ConvectionCoeff_Ref))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Heat_Conductivity, ConvectionCoeffUnits_Ref).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(CONDUCTIVITY_UNITS, ConvectionCoeffUnits_Ref).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case JunctionCommon.JncParamPos.HT_REF_MASS_FLOW
                 If CommonStrings.UnitsExist(MassFlowUnits_Ref) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(MassFlow_Ref))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.MassFlowRate, MassFlowUnits_Ref).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(MASSFLOWRATE_UNITS, MassFlowUnits_Ref).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case JunctionCommon.JncParamPos.HT_REF_DYNAMIC_VISC
                 If CommonStrings.UnitsExist(DynamicViscosityUnits_Ref) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(DynamicViscosity_Ref))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Dynamic_Viscos, DynamicViscosityUnits_Ref).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(VISCOSITY_UNITS, DynamicViscosityUnits_Ref).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
@@ -426,7 +426,7 @@ Partial Friend Class HeatExchanger
             Case JunctionCommon.JncParamPos.HT_PRIM_SIDE_CONVECTION_COEFF
                 If CommonStrings.UnitsExist(SecondConvectionCoefficientUnits) Then
                     ClipSB.Append(vbTab & CommonStrings.ToSTR(SecondConvectionCoefficient))
-                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(Units_Mod.iUnitsEnum.Heat_Conductivity, SecondConvectionCoefficientUnits).Trim)
+                    ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(CONDUCTIVITY_UNITS, SecondConvectionCoefficientUnits).Trim)
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If

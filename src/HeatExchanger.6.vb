@@ -43,9 +43,9 @@ Partial Friend Class HeatExchanger
                         ' outside the four branches leaves "Flow: " with nothing after it.
                         Dim tempStr As String = "Flow: "
                         If FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VOLFLOW Then
-                            tempStr &= "Vol. Flow Rate, " & GetCustomDisplayUnit(GlobalDeclarations.VOLUMETRIC_FLOW_UNITS, FlowUnits).Trim
+                            tempStr &= "Vol. Flow Rate, " & GetCustomDisplayUnit(VOLFLOWRATE_UNITS, FlowUnits).Trim
                         ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_MASSFLOW Then
-                            tempStr &= "Mass Flow Rate, " & GetCustomDisplayUnit(GlobalDeclarations.MASS_FLOW_UNITS, FlowUnits).Trim
+                            tempStr &= "Mass Flow Rate, " & GetCustomDisplayUnit(MASSFLOWRATE_UNITS, FlowUnits).Trim
                         ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VELOCITY Then
                             tempStr &= "Velocity, " & GetCustomDisplayUnit(GlobalDeclarations.VELOCITY_UNITS, FlowUnits).Trim
                         ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_REYNOLDS Then
@@ -58,7 +58,7 @@ Partial Friend Class HeatExchanger
                             ' Curves given as head use the head unit list. All other pressure
                             ' types use the pressure unit list.
                             If PressureType = GlobalDeclarations.PressureTypeEnum.TYPE_HGL Then
-                                tempStr = tempStr & "Head Loss, " & GetCustomDisplayUnit(GlobalDeclarations.MIN_HEAD_UNITS, PressureUnits).Trim
+                                tempStr = tempStr & "Head Loss, " & GetCustomDisplayUnit(LENGTH_UNITS, PressureUnits).Trim
                             Else
                                 tempStr = tempStr & "Pressure Loss, " & GetCustomDisplayUnit(GlobalDeclarations.PRESSURE_UNITS, PressureUnits).Trim
                             End If
@@ -121,7 +121,7 @@ Partial Friend Class HeatExchanger
                 Select Case HexType
                     Case GlobalDeclarations.HexEnum.hxHeatRate
                         ' Without a units string, "N/A" is shown instead of a bare number.
-                        If CommonStrings.UnitsExist(HeatRateUnits) Then Return CommonStrings.ToSTR(HeatRate) & " " & GetCustomDisplayUnit(GlobalDeclarations.HEAT_RATE_UNITS, HeatRateUnits).Trim
+                        If CommonStrings.UnitsExist(HeatRateUnits) Then Return CommonStrings.ToSTR(HeatRate) & " " & GetCustomDisplayUnit(HEATRATE_UNITS, HeatRateUnits).Trim
                         Return "N/A"
                     Case GlobalDeclarations.HexEnum.hxRawDataHeatRate
                         ' The heat-rate table has its own file name, separate from the loss
@@ -147,10 +147,10 @@ Partial Friend Class HeatExchanger
                     Case Else : Return "N/A"
                 End Select
             Case Junction.ModelDataEnum.mDHeatSecondFluidFlowRate
-                If CommonStrings.UnitsExist(SecondFlowRateUnits) Then Return CommonStrings.ToSTR(SecondFlowRate) & " " & GetCustomDisplayUnit(GlobalDeclarations.MASS_FLOW_UNITS, SecondFlowRateUnits).Trim
+                If CommonStrings.UnitsExist(SecondFlowRateUnits) Then Return CommonStrings.ToSTR(SecondFlowRate) & " " & GetCustomDisplayUnit(MASSFLOWRATE_UNITS, SecondFlowRateUnits).Trim
                 Return "N/A"
             Case Junction.ModelDataEnum.mDHeatSecondFluidSpecificHeat
-                If CommonStrings.UnitsExist(SecondSpecificHeatUnits) Then Return CommonStrings.ToSTR(SecondSpecificHeat) & " " & GetCustomDisplayUnit(GlobalDeclarations.SPEC_HEAT_UNITS, SecondSpecificHeatUnits).Trim
+                If CommonStrings.UnitsExist(SecondSpecificHeatUnits) Then Return CommonStrings.ToSTR(SecondSpecificHeat) & " " & GetCustomDisplayUnit(SPECIFICHEAT_UNITS, SecondSpecificHeatUnits).Trim
                 Return "N/A"
             Case Junction.ModelDataEnum.mDHeatSecondFluidInletTempDisplayOnly
                 If CommonStrings.UnitsExist(SecondInletTempUnits) Then Return CommonStrings.ToSTR(SecondInletTemp) & " " & GetCustomDisplayUnit(GlobalDeclarations.TEMPERATURE_UNITS, SecondInletTempUnits).Trim
@@ -159,7 +159,7 @@ Partial Friend Class HeatExchanger
                 If CommonStrings.UnitsExist(SecondAreaUnits) Then Return CommonStrings.ToSTR(SecondArea) & " " & GetCustomDisplayUnit(GlobalDeclarations.AREA_UNITS, SecondAreaUnits).Trim
                 Return "N/A"
             Case Junction.ModelDataEnum.mDHeatSecondConvCoeff
-                If CommonStrings.UnitsExist(SecondConvCoefficientUnits) Then Return CommonStrings.ToSTR(SecondConvCoefficient) & " " & GetCustomDisplayUnit(GlobalDeclarations.CONVECTIVECOEFF_UNITS, SecondConvCoefficientUnits).Trim
+                If CommonStrings.UnitsExist(SecondConvCoefficientUnits) Then Return CommonStrings.ToSTR(SecondConvCoefficient) & " " & GetCustomDisplayUnit(CONVECTCOEFF_UNITS, SecondConvCoefficientUnits).Trim
                 Return "N/A"
             Case Junction.ModelDataEnum.mDHeatHeatTransferDesignFactor
                 Return CommonStrings.ToSTR(DesignFactorHeatTransfer)

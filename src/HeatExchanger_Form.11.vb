@@ -448,7 +448,7 @@ Partial Friend Class HeatExchanger_Form
                 With ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber)
                     ' TempScenarioDataArray has one entry per parent junction and is passed with
                     ' every entry False.
-                    Call .UpdateScenarioJct(CurrentJctIndex, TempScenarioDataArray)
+                    Call .UpdateScenarioJct(CurrentJctIndex, TempScenarioDataArray, False)
                 End With
                 With JctObj(CurrentJctIndex)
                     ' Moves this junction's raw data references from the previous file to the
@@ -460,7 +460,7 @@ Partial Friend Class HeatExchanger_Form
 
             If (TempHeatRawDataOverwrite = 1) Or (TempHeatRawDataOverwrite = 4) Then                       'replacing heat rate RawData here and in others
                 With ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber)
-                    Call .UpdateScenarioJct(CurrentJctIndex, TempScenarioDataArray)
+                    Call .UpdateScenarioJct(CurrentJctIndex, TempScenarioDataArray, False)
                 End With
                 With JctObj(CurrentJctIndex)
                     RawDataManager.ChangeRawDataRefsOnDataSetChange(.Number, 1, PrevHeatRateDataFile, .JHeatExch.HeatRateRawDataFileName)

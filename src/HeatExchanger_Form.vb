@@ -17,6 +17,7 @@ Partial Friend Class HeatExchanger_Form
     InitializeComponent()
   End Sub
 
+  Private su As Boolean
   <DebuggerNonUserCode()>
   Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
     If Disposing Then

@@ -195,11 +195,11 @@ Module JoinPipes
                 Case JunctionTypeEnum.VALVE
                     If Junction.JValve.ValveSource = valveSourceEnum.valveSourceHandbook Then
                         K = 0
-                    ElseIf Junction.JValve.LossType = lossModelEnum.lossModelHL_Cv_Polynomial Then
+                    ElseIf Junction.JValve.LossType = lossModelEnum.lossModelCvPolynomial Then
 
                     ElseIf Junction.JValve.LossType = lossModelEnum.lossModelCvArrowX Then
 
-                    ElseIf Junction.JValve.LossType = lossModelEnum.lossModelK Then
+                    ElseIf Junction.JValve.LossType = lossModelEnum.lossModelKConstant Then
                         K = Junction.JValve.LossValue(diaChangeEnum.diaInput)
                     Else
                         K = 0
@@ -209,7 +209,7 @@ Module JoinPipes
                 Case JunctionTypeEnum.ELBOW
                     K = Junction.JElbow.LossValue(diaChangeEnum.diaInput)
                 Case JunctionTypeEnum.ORIFICE
-                    If Junction.JOrifice.LossType = lossModelEnum.lossModelCd OrElse Junction.JOrifice.LossType = lossModelEnum.lossModelHL_Equation Then
+                    If Junction.JOrifice.LossType = lossModelEnum.lossModelCdA OrElse Junction.JOrifice.LossType = lossModelEnum.lossModelHL_Equation Then
                         ' Solver data is set up first so FlowAreaSolver is current before the
                         ' ratio is taken. Without flow-area units the ratio is 1.
                         Call Junction.JOrifice.SetupInitialSolverData(GlobalDeclarations.analysisTypeEnum.analysisTypeSteady)
@@ -220,7 +220,7 @@ Module JoinPipes
                         K = Junction.JOrifice.LossValue(diaChangeEnum.diaInput)
                     End If
                 Case JunctionTypeEnum.VENTURI
-                    If Junction.JVenturi.LossType = lossModelEnum.lossModelCd Then
+                    If Junction.JVenturi.LossType = lossModelEnum.lossModelCdA Then
                         ' The flow area is converted to square feet to match the pipe's solver
                         ' area used as the divisor.
                         Dim AreaRatio As Single = Convert_To_Feet_Squared(Junction.JVenturi.FlowAreaUnits) * Junction.JVenturi.FlowArea _
@@ -511,7 +511,7 @@ Module JoinPipes
                             End Select
                         Case ValveLossIsNotXTCompressible
                             If GetAppNumber("") = 6 OrElse GetAppNumber("") = 20 Then
-                                If Not Junction.JctType = JunctionTypeEnum.VALVE OrElse (Not Junction.JValve.LossType = lossModelEnum.lossModelHL_Cv_Polynomial _
+                                If Not Junction.JctType = JunctionTypeEnum.VALVE OrElse (Not Junction.JValve.LossType = lossModelEnum.lossModelCvPolynomial _
                                              AndAlso Not Junction.JValve.LossType = lossModelEnum.lossModelCvArrowX) Then
                                     Me.CheckResult = Result.Pass
                                 Else

@@ -165,7 +165,7 @@ Partial Friend Class JunctionCommon
             Call ClearAllDesignAlerts()
             If CopyLevel < 4 Then
                 For j = 1 To .NumDesignAlerts
-                    Call AddDesignAlert(.DesignAlert(j), .DesignAlertVersion(j), .DesignAlertObjType(j))
+                    Call AddDesignAlert(.DesignAlertSetID(j), .DesignAlertVersion(j), .DesignAlertObjType(j))
                 Next
             End If
 

@@ -69,28 +69,28 @@ Partial Friend Class JunctionCommon
                     ' Positive checks K_In, negative checks K_Out, and the other side counts only
                     ' when CheckAllLosses is True. Negative entries are never > 0, so they count
                     ' as zero.
-                    If ((PipeIndexSigned(i) > 0) AndAlso ((JBranch.Get_K_In(i) > 0) OrElse _
-                            (CheckAllLosses AndAlso (JBranch.Get_K_Out(i) > 0)))) OrElse _
-                            (PipeIndexSigned(i) < 0) AndAlso ((JBranch.Get_K_Out(i) > 0) OrElse _
-                            (CheckAllLosses AndAlso (JBranch.Get_K_In(i) > 0))) Then
+                    If ((PipeIndexSigned(i) > 0) AndAlso ((JBranch.K_In(i) > 0) OrElse _
+                            (CheckAllLosses AndAlso (JBranch.K_Out(i) > 0)))) OrElse _
+                            (PipeIndexSigned(i) < 0) AndAlso ((JBranch.K_Out(i) > 0) OrElse _
+                            (CheckAllLosses AndAlso (JBranch.K_In(i) > 0))) Then
                         Return False
                     End If
                 Next i
             Case jtTank
                 For i = 1 To NumberOfPipes
-                    If ((PipeIndexSigned(i) > 0) AndAlso ((JTank.Get_K_In(i) > 0) OrElse _
-                            (CheckAllLosses AndAlso (JTank.Get_K_Out(i) > 0)))) OrElse _
-                            (PipeIndexSigned(i) < 0) AndAlso ((JTank.Get_K_Out(i) > 0) OrElse _
-                            (CheckAllLosses AndAlso (JTank.Get_K_In(i) > 0))) Then
+                    If ((PipeIndexSigned(i) > 0) AndAlso ((JTank.K_In(i) > 0) OrElse _
+                            (CheckAllLosses AndAlso (JTank.K_Out(i) > 0)))) OrElse _
+                            (PipeIndexSigned(i) < 0) AndAlso ((JTank.K_Out(i) > 0) OrElse _
+                            (CheckAllLosses AndAlso (JTank.K_In(i) > 0))) Then
                         Return False
                     End If
                 Next i
             Case jtPresKnown
                 For i = 1 To NumberOfPipes
-                    If ((PipeIndexSigned(i) > 0) AndAlso ((JPresKnown.Get_K_In(i) > 0) OrElse _
-                            (CheckAllLosses AndAlso (JPresKnown.Get_K_Out(i) > 0)))) OrElse _
-                            (PipeIndexSigned(i) < 0) AndAlso ((JPresKnown.Get_K_Out(i) > 0) OrElse _
-                            (CheckAllLosses AndAlso (JPresKnown.Get_K_In(i) > 0))) Then
+                    If ((PipeIndexSigned(i) > 0) AndAlso ((JPresKnown.K_In(i) > 0) OrElse _
+                            (CheckAllLosses AndAlso (JPresKnown.K_Out(i) > 0)))) OrElse _
+                            (PipeIndexSigned(i) < 0) AndAlso ((JPresKnown.K_Out(i) > 0) OrElse _
+                            (CheckAllLosses AndAlso (JPresKnown.K_In(i) > 0))) Then
                         Return False
                     End If
                 Next i

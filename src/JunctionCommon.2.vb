@@ -202,15 +202,15 @@ Partial Friend Class JunctionCommon
 								' list.
 								ClearAllDesignAlerts()
 								For CustomJctcomNum = 1 To .NumDesignAlerts
-									AddDesignAlert(.DesignAlert(CustomJctcomNum), .DesignAlertVersion(CustomJctcomNum), ComponentData.objtypesEnum.objtypeJct)
+									AddDesignAlert(.DesignAlertSetID(CustomJctcomNum), .DesignAlertVersion(CustomJctcomNum), ComponentData.objtypesEnum.objtypeJct)
 								Next CustomJctcomNum
 
 							ElseIf GetGEJctGridComboListEnum(geJctDesignLimitsComboText) = geEnumGridComboListJctSWO.geJctFillBlanks Then
 
 								' Adds only the source alerts this junction lacks.
 								For CustomJctcomNum = 1 To .NumDesignAlerts
-									If GetDesignAlertIndexInObject(.DesignAlert(CustomJctcomNum)) = 0 Then
-										AddDesignAlert(.DesignAlert(CustomJctcomNum), .DesignAlertVersion(CustomJctcomNum), ComponentData.objtypesEnum.objtypeJct)
+									If GetDesignAlertIndexInObject(.DesignAlertSetID(CustomJctcomNum)) = 0 Then
+										AddDesignAlert(.DesignAlertSetID(CustomJctcomNum), .DesignAlertVersion(CustomJctcomNum), ComponentData.objtypesEnum.objtypeJct)
 									End If
 								Next CustomJctcomNum
 							ElseIf GetGEJctGridComboListEnum(geJctDesignLimitsComboText) = geEnumGridComboListJctSWO.geJctDoNotAddDelete Then
@@ -218,8 +218,8 @@ Partial Friend Class JunctionCommon
 								' Removes from this junction every alert that the source also has.
 								' CompIndex is reused here as scratch.
 								For CustomJctcomNum = 1 To .NumDesignAlerts
-									CompIndex = GetDesignAlertIndexInObject(.DesignAlert(CustomJctcomNum))
-									If CompIndex > 0 Then RemoveDesignAlert(.DesignAlert(CustomJctcomNum))
+									CompIndex = GetDesignAlertIndexInObject(.DesignAlertSetID(CustomJctcomNum))
+									If CompIndex > 0 Then RemoveDesignAlert(.DesignAlertSetID(CustomJctcomNum))
 								Next CustomJctcomNum
 							Else
 								WriteLog()

@@ -414,7 +414,7 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.Reservoir
+            Case JunctionTypeEnum.TANK
                 If VarIndex = 0 Then
                     GetGSCVarText = "Liquid Level"
                 ElseIf VarIndex = 1 Then

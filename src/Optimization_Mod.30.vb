@@ -123,7 +123,7 @@ Partial Module Optimization_Mod
         'Note: this function corresponds to AddGroupToList routine in UNGROUPS.BAS
 
         'add common size group or max cost group to groups collection
-        Dim Result As Boolean = WkspGroups.AddGroup(NewGroupName, NewGroupType, True, True) 'last flag is that the function is being used from the GUI and thus a check for an existing group name confition should be made before adding.
+        Dim Result As Boolean = WkspGroups.AddGroup(NewGroupName, NewGroupType, True) 'last flag: check the master registry for an existing group name before adding.
         ' Only a failure on the first group stops the function. Nothing is saved or flagged in
         ' that case.
         If Result = False Then Return Result
@@ -131,7 +131,7 @@ Partial Module Optimization_Mod
         'Add a child group to the scenario collection. 
         'Note that group names are always unique within the groups collections of each of the scenarios. So we can use this result to create a group in each of the scenarios. 
         'Also, the group creation in the child scenarios always starts at the child scenario that is making the group. 
-        ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, NewGroupType)
+        ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, NewGroupType, True)
 
         Select Case NewGroupType
             ' A pump or control valve max cost group is a set of three groups with the same name:
@@ -146,14 +146,14 @@ Partial Module Optimization_Mod
                 'Add a child group to the scenario collection. 
                 'Note that group names are always unique within the groups collections of each of the scenarios. So we can use this result to create a group in each of the scenarios. 
                 'Also, the group creation in the child scenarios always starts at the child scenario that is making the group. 
-                ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, Mtype)
+                ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, Mtype, True)
 
                 Mtype = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint
                 Result = WkspGroups.AddGroup(NewGroupName, Mtype, True)
                 'Add a child group to the scenario collection. 
                 'Note that group names are always unique within the groups collections of each of the scenarios. So we can use this result to create a group in each of the scenarios. 
                 'Also, the group creation in the child scenarios always starts at the child scenario that is making the group. 
-                ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, Mtype)
+                ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, Mtype, True)
 
             Case Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial 'if we just made a max cost control valve group, we need to add two more groups
                 'for Maint and Install
@@ -162,13 +162,13 @@ Partial Module Optimization_Mod
                 'Add a child group to the scenario collection. 
                 'Note that group names are always unique within the groups collections of each of the scenarios. So we can use this result to create a group in each of the scenarios. 
                 'Also, the group creation in the child scenarios always starts at the child scenario that is making the group. 
-                ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, Mtype)
+                ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, Mtype, True)
                 Mtype = Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint
                 Result = WkspGroups.AddGroup(NewGroupName, Mtype, True)
                 'Add a child group to the scenario collection. 
                 'Note that group names are always unique within the groups collections of each of the scenarios. So we can use this result to create a group in each of the scenarios. 
                 'Also, the group creation in the child scenarios always starts at the child scenario that is making the group. 
-                ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, Mtype)
+                ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups(WkspGroups.NumGroups).BuildData, NewGroupName, Mtype, True)
         End Select
 
 
@@ -217,7 +217,7 @@ Partial Module Optimization_Mod
 
                 'Put the object in each child scenario if it exists. This is important if the group is already being used in a child scenario. 
                 ' It then later gets modified in a child group and the object is added back into the group in a parent scenario. 
-                UpdateChildScenarioGroups(GroupType, objtypesEnum.objtypePipe, PipeObj(ObjectIndex).Number)
+                UpdateChildScenarioGroups(GroupType, objtypesEnum.objtypePipe, PipeObj(ObjectIndex).Number, -1, i)
 
             Case Else
                 ' The junction is added to the workspace group only if it is not already there, so
@@ -236,7 +236,7 @@ Partial Module Optimization_Mod
                 ' the three max cost groups links to its own cost type.
                 JctObj(ObjectIndex).SetMaxCostGroup(CostType, GroupName)
 
-                UpdateChildScenarioGroups(GroupType, objtypesEnum.objtypeJct, JctObj(ObjectIndex).Number)
+                UpdateChildScenarioGroups(GroupType, objtypesEnum.objtypeJct, JctObj(ObjectIndex).Number, -1, i)
         End Select
 
         FORMSizingPanel.SetModelSaveFlag()

@@ -1874,7 +1874,7 @@ Friend Class Orifice
                                     StrVal &= "0"
                                 End If
                             Next i
-                            Dim rds As RawDataSet = RawDataManager.Item(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
+                            Dim rds As RawDataSet = RawDataManager(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
                             If rds Is Nothing Then
                                 Return StrVal
                             Else
@@ -1888,7 +1888,7 @@ Friend Class Orifice
                                 Return Tuple.Create(StrVal, rds)
                             End If
                         ElseIf CurveFitType = 2 Then
-                            Dim rds As RawDataSet = RawDataManager.Item(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
+                            Dim rds As RawDataSet = RawDataManager(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
                             If rds Is Nothing Then
                                 Return "Undefined"
                             Else
@@ -3194,7 +3194,7 @@ Friend Class Orifice
                     TempRDSIndex = RawDataManager.GetDataSetIndex(Parent.RawDataFileName)
                     If TempRDSIndex > 0 Then
                         ' An X-Y table needs at least two points to interpolate.
-                        If RawDataManager.Item(TempRDSIndex).NumDataPoints > 1 Then
+                        If RawDataManager(TempRDSIndex).NumDataPoints > 1 Then
                             DataExists = True
                         End If
 

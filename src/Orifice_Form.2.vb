@@ -18,6 +18,7 @@ Partial Friend Class Orifice_Form
         InitializeComponent()
     End Sub
 
+    Private xt As Boolean
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

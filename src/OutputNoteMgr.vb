@@ -498,7 +498,7 @@ Friend Class OutputNoteMgr
                 ObjectType = objtypesEnum.objtypeJct
             Case Else
                 For i As Integer = 1 To 29
-                    If FORMOutput.SteadyGridTags(i) <> Grid.Tag Then Continue For
+                    If FORMOutput.GridTagJctAll(i) <> Grid.Tag Then Continue For
 
                     ObjectType = objtypesEnum.objtypeJct
                     Exit For

@@ -161,7 +161,7 @@ Partial Friend Class Output_Form
                         ' Grids not matched above are compared against positions 1 to 29 of Me.
                         ' The first match opens a junction alert, then the loop stops.
                         For intPumpGrid = 1 To 29
-                            If Me(intPumpGrid) = QuickGrid.Tag Then
+                            If GridTagJctAll(intPumpGrid) = QuickGrid.Tag Then
 
                                 'Get the output params index for this pump data; exit sub - the object may be being edited - can't create a design alert at this time
                                 Dim outputparamIDX = GetOutputParameterIndex(objtypesEnum.objtypeJct, ColNum)

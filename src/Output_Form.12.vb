@@ -250,7 +250,7 @@ Partial Friend Class Output_Form
                         ' If no index from 1 to 29 matches the tag, StringNeeded stays False and
                         ' the grid is still sorted numerically.
                         For i = 1 To 29
-                            If Me(i) = GridData.Tag Then
+                            If GridTagJctAll(i) = GridData.Tag Then
                                 If GridData.Rows > 100 Then
                                     SortForm.LBL_Info.Text = "Sorting Junction Table by " & JctOutputParams(OutputData.DisplayOrderJct(SortCol).ParamID).HeaderNoUnits
                                     SortForm.Show()

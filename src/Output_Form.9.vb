@@ -105,7 +105,7 @@ Partial Friend Class Output_Form
 						' summary grids.
 						Case Else
 							For i = 1 To 29
-								If Me(i) = QuickGrid.Tag Then
+								If GridTagJctAll(i) = QuickGrid.Tag Then
 									GRDLST_JunctionOutput.Item(i).MouseDownRow = 0
 									JunctionOutputGrid_DoubleClick(GRDLST_JunctionOutput.Item(i), New EventArgs)
 									Exit For

@@ -103,6 +103,21 @@ Partial Friend Class Output_Form
     Dim mvarGridTagPipeInternal As String
 
     ''' <summary>
+    ''' Highest warning level (warninglevelEnum) of the current output.
+    ''' </summary>
+    Friend Property WarningLevel() As Integer
+        Get
+            Return mvarWarningLevel
+        End Get
+        Set(ByVal Value As Integer)
+            mvarWarningLevel = Value
+        End Set
+    End Property
+    Friend Sub ClearWarningLevel()
+        mvarWarningLevel = warninglevelEnum.warninglevelNone
+    End Sub
+
+    ''' <summary>
     ''' The print settings of the output; the designer assigns a new PrintFormatProps.
     ''' </summary>
     Friend Property PrintFormat() As PrintFormatProps
@@ -211,9 +226,9 @@ Partial Friend Class Output_Form
         End Get
     End Property
     ''' <summary>
-    ''' The output tag of junction type Index (1 to 29); the form's default property, so Me(i) reads it.
+    ''' The output tag of junction type Index (1 to 29).
     ''' </summary>
-    Default Friend ReadOnly Property GridTagJctAll(ByVal Index As Integer) As String
+    Friend ReadOnly Property GridTagJctAll(ByVal Index As Integer) As String
         Get
             Return mvarGridTagJctAll(Index)
         End Get

@@ -135,7 +135,7 @@ Partial Friend Class Pipe_Form
                             Dim IDComponentUnits As String = GetCustomDisplayUnit(10, Obj.IDUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             If Not FieldsMatch = True Then
-                                CMB_InnerDiameterUnits.RENVEVIAListAdd(IDComponentUnits, Obj.IDUnits)
+                                CMB_InnerDiameterUnits.RENVEVIAListAdd(IDComponentUnits, Obj.IDUnits, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             End If
                             TXT_InnerDiameter.Text = CommonStrings.ToSTR(Obj.ID)
@@ -153,7 +153,7 @@ Partial Friend Class Pipe_Form
                             Dim WTComponentUnits As String = GetCustomDisplayUnit(10, Obj.WallThicknessUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_WallThicknessUnits, Obj.WallThicknessUnits)
                             If Not FieldsMatch = True Then
-                                CMB_WallThicknessUnits.RENVEVIAListAdd(WTComponentUnits, Obj.WallThicknessUnits)
+                                CMB_WallThicknessUnits.RENVEVIAListAdd(WTComponentUnits, Obj.WallThicknessUnits, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_WallThicknessUnits, Obj.WallThicknessUnits)
                             End If
                             ' A wall thickness of zero or below leaves the box empty rather than
@@ -171,7 +171,7 @@ Partial Friend Class Pipe_Form
                             Dim MEComponentUnits As String = GetCustomDisplayUnit(12, Obj.ModulusElasticityUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_ModulusElasticityUnits, Obj.ModulusElasticityUnits)
                             If Not FieldsMatch = True Then
-                                CMB_ModulusElasticityUnits.RENVEVIAListAdd(MEComponentUnits, Obj.ModulusElasticityUnits)
+                                CMB_ModulusElasticityUnits.RENVEVIAListAdd(MEComponentUnits, Obj.ModulusElasticityUnits, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_ModulusElasticityUnits, Obj.ModulusElasticityUnits)
                             End If
                             ' Only a positive modulus is shown, so zero or a negative value leaves
@@ -194,7 +194,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.NonCylinderDimension1Units)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
+                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             End If
                         End If
@@ -205,7 +205,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.NonCylinderDimension2Units)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, Obj.NonCylinderDimension2Units)
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder2Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension2Units)
+                                CMB_NonCylinder2Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension2Units, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, Obj.NonCylinderDimension2Units)
                             End If
                         End If
@@ -219,7 +219,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.IDUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             If Not FieldsMatch = True Then
-                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits)
+                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             End If
                         End If
@@ -232,7 +232,7 @@ Partial Friend Class Pipe_Form
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
 
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
+                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             End If
                         End If
@@ -244,7 +244,7 @@ Partial Friend Class Pipe_Form
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, Obj.NonCylinderDimension2Units)
 
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder2Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension2Units)
+                                CMB_NonCylinder2Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension2Units, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, Obj.NonCylinderDimension2Units)
                             End If
                         End If
@@ -255,7 +255,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.IDUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             If Not FieldsMatch = True Then
-                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits)
+                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits, -1)
                                 ' Unlike cases 1 and 4, case 2 calls UpdateHydraulicDiameter a
                                 ' second time once the missing unit has been added to the combo.
                                 UpdateHydraulicDiameter()
@@ -270,7 +270,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.IDUnits)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             If Not FieldsMatch = True Then
-                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits)
+                                CMB_InnerDiameterUnits.RENVEVIAListAdd(ComponentUnits, Obj.IDUnits, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, Obj.IDUnits)
                             End If
                         End If
@@ -281,7 +281,7 @@ Partial Friend Class Pipe_Form
                             ComponentUnits = GetCustomDisplayUnit(10, Obj.NonCylinderDimension1Units)
                             FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             If Not FieldsMatch = True Then
-                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units)
+                                CMB_NonCylinder1Units.RENVEVIAListAdd(ComponentUnits, Obj.NonCylinderDimension1Units, -1)
                                 FieldsMatch = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, Obj.NonCylinderDimension1Units)
                             End If
                         End If

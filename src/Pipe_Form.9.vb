@@ -657,7 +657,7 @@ Partial Friend Class Pipe_Form
         CMB_PipeThickness.BindStart()
         ' The thickness combo always holds the entries "1" through "10".
         For NewKey = 1 To 10
-            CMB_PipeThickness.RENVEVIAListAdd(ToSTR(NewKey))
+            CMB_PipeThickness.RENVEVIAListAdd(ToSTR(NewKey), NewKey)
         Next NewKey
         CMB_PipeThickness.BindEnd()
 
@@ -672,7 +672,7 @@ Partial Friend Class Pipe_Form
 
 
         'Initially fill the units
-        LoadUnitsInCombo(CMB_EquivLengthUnits)
+        LoadUnitsInCombo(CMB_EquivLengthUnits, UnitsType.unitsLength)
 
         LoadFlag = False
 

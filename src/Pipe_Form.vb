@@ -66,6 +66,7 @@ Partial Friend Class Pipe_Form
         CMB_Type.BindEnd()
     End Sub
 
+    Private aaf As Boolean
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
         ' Managed objects are released only when Dispose is called explicitly. On the

@@ -1820,7 +1820,7 @@ ErrorHandler:
         ReDim Preserve PrintString(ArraySize)
 
         LocalPipeLoss = 0
-        For cat = FittingLossItem.addlossCatEnum.addlossCatElbow To FittingLossItem.addlossCatEnum.addlossCatDynamics
+        For cat = FittingLossItem.addlossCatEnum.addlossCatElbow To FittingLossItem.addlossCatEnum.addlossCatMax
             TotalQty = 0
             VariableK = False
 

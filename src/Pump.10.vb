@@ -103,12 +103,12 @@ Partial Friend Class Pump
                 Exit Sub
             Case PumpParams.ppThermalPercentage
                 ClipSB.Append(vbTab & ToSTR(ThermalPercentage))
-                ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPercent, ThermalPercentageUnits))
+                ClipSB.Append(vbTab & GetCustomDisplayUnit(PERCENT_UNITS, ThermalPercentageUnits))
             Case PumpParams.ppSealDrag
                 If CurrentSealDrag > 0 Then
                     If UnitsExist(SealDragUnits(CurrentSealDrag)) Then
                         ClipSB.Append(vbTab & SealDrag(CurrentSealDrag))
-                        ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPower, SealDragUnits(CurrentSealDrag).Trim()))
+                        ClipSB.Append(vbTab & GetCustomDisplayUnit(POWER_UNITS, SealDragUnits(CurrentSealDrag).Trim()))
                     Else
                         ClipSB.Append(vbTab & vbTab)
                     End If
@@ -118,7 +118,7 @@ Partial Friend Class Pump
             Case PumpParams.ppshaftsize
                 If UnitsExist(ShaftSizeUnits) Then
                     ClipSB.Append(vbTab & ToSTR(ShaftSize))
-                    ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufLength, ShaftSizeUnits.Trim()))
+                    ClipSB.Append(vbTab & GetCustomDisplayUnit(LENGTH_UNITS, ShaftSizeUnits.Trim()))
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
@@ -128,7 +128,7 @@ Partial Friend Class Pump
                     ' Maximum and minimum diameter share one unit, so this row has three cells and
                     ' the blank branch has three tabs.
                     ClipSB.Append(vbTab & ToSTR(MinImpellerDia))
-                    ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufLength, MaxMinImpellerDiaUnits.Trim()))
+                    ClipSB.Append(vbTab & GetCustomDisplayUnit(LENGTH_UNITS, MaxMinImpellerDiaUnits.Trim()))
                 Else
                     ClipSB.Append(vbTab & vbTab & vbTab)
                 End If
@@ -141,7 +141,7 @@ Partial Friend Class Pump
                     Case refdensityEnum.WaterAtSTP
                         ClipSB.Append(vbTab & "Water @STP" & vbTab)
                     Case refdensityEnum.UserSpecified
-                        ClipSB.Append(vbTab & RefDensityUserValue.ToString() & vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufDensity, RefDensityUserUnits))
+                        ClipSB.Append(vbTab & RefDensityUserValue.ToString() & vbTab & GetCustomDisplayUnit(DENSITY_UNITS, RefDensityUserUnits))
                 End Select
             Case PumpParams.ppOptimizeFlag
                 ' Flag 5 means sized, 3 cost in sizing and 2 cost report only. Any other value,
@@ -185,36 +185,36 @@ Partial Friend Class Pump
                     Select Case FlowType
                         Case FlowTypeEnum.TYPE_VOLFLOW
                             ClipSB.Append(vbTab & "Vol. Flow Rate")
-                            ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufFlow, FlowUnits.Trim()))
+                            ClipSB.Append(vbTab & GetCustomDisplayUnit(VOLFLOWRATE_UNITS, FlowUnits.Trim()))
                         Case FlowTypeEnum.TYPE_MASSFLOW
                             ClipSB.Append(vbTab & "Mass Flow Rate")
-                            ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufMassFlow, FlowUnits.Trim()))
+                            ClipSB.Append(vbTab & GetCustomDisplayUnit(MASSFLOWRATE_UNITS, FlowUnits.Trim()))
                         Case FlowTypeEnum.TYPE_MASSFLOW_CORRECTED
                             ClipSB.Append(vbTab & "Corrected Mass Flow")
-                            ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufMassFlow, FlowUnits.Trim()))
+                            ClipSB.Append(vbTab & GetCustomDisplayUnit(MASSFLOWRATE_UNITS, FlowUnits.Trim()))
                         Case FlowTypeEnum.TYPE_MASSFLOW_NONDIMENSIONAL
                             ClipSB.Append(vbTab & "Non-dimensional Mass Flow")
                             ' Composite unit text built as "<mass flow unit> * <temperature
                             ' unit>^0.5 / <pressure unit>", using the reference inlet units.
-                            ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufMassFlow, FlowUnits.Trim()) & " * " & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufTemperature, RefInletTemperatureUnits.Trim) & "^0.5 / " & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPressure, RefInletPressureUnits.Trim))
+                            ClipSB.Append(vbTab & GetCustomDisplayUnit(MASSFLOWRATE_UNITS, FlowUnits.Trim()) & " * " & GetCustomDisplayUnit(TEMPERATURE_UNITS, RefInletTemperatureUnits.Trim) & "^0.5 / " & GetCustomDisplayUnit(PRESSURE_UNITS, RefInletPressureUnits.Trim))
                     End Select
 
                     ' A compressor map is always shown as a stagnation pressure ratio, whatever
                     ' PressureType holds.
                     If PumpCategory = PumpCategoryEnum.CompressorMap Then
                         ClipSB.Append(vbTab & "Stagnation Pressure Ratio")
-                        ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPercent, PressureUnits.Trim()))
+                        ClipSB.Append(vbTab & GetCustomDisplayUnit(PERCENT_UNITS, PressureUnits.Trim()))
                     Else
                         Select Case PressureType
                             Case PressureTypeEnum.TYPE_HGL
                                 ClipSB.Append(vbTab & "Head Rise")
-                                ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufAxialLength, PressureUnits.Trim()))
+                                ClipSB.Append(vbTab & GetCustomDisplayUnit(LENGTH_UNITS, PressureUnits.Trim()))
                             Case PressureTypeEnum.TYPE_PRESSURE
                                 ClipSB.Append(vbTab & "Pressure Rise")
-                                ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufDp, PressureUnits.Trim()))
+                                ClipSB.Append(vbTab & GetCustomDisplayUnit(PRESSURE_DIFF_UNITS, PressureUnits.Trim()))
                             Case PressureTypeEnum.TYPE_COMPRESSION_RATIO
                                 ClipSB.Append(vbTab & "Compression Ratio")
-                                ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPercent, PressureUnits.Trim()))
+                                ClipSB.Append(vbTab & GetCustomDisplayUnit(PERCENT_UNITS, PressureUnits.Trim()))
                         End Select
                     End If
                 Else
@@ -258,7 +258,7 @@ Partial Friend Class Pump
                             ' NumNPSHCurveFitConsts, then zeros.
                             For i = 0 To 4
                                 If i <= .NumNPSHCurveFitConsts Then
-                                    ClipSB.Append(vbTab & ToSTR(.NPSHConstant(i)))
+                                    ClipSB.Append(vbTab & ToSTR(.NPSHCurveFitConstant(i)))
                                 Else
                                     ClipSB.Append(vbTab & ToSTR(0))
                                 End If
@@ -327,21 +327,21 @@ Partial Friend Class Pump
             Case PumpParams.ppNPSHRefElevation
                 If UnitsExist(ParentObj.ElevationUnits) Then
                     ClipSB.Append(vbTab & ToSTR(mvarNPSHRefElevation))
-                    ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufAxialLength, ParentObj.ElevationUnits.Trim()))
+                    ClipSB.Append(vbTab & GetCustomDisplayUnit(LENGTH_UNITS, ParentObj.ElevationUnits.Trim()))
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case PumpParams.ppNominalEfficiency
                 If UnitsExist(NominalEfficiencyUnits) Then
                     ClipSB.Append(vbTab & ToSTR(NominalEfficiency))
-                    ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPercent, NominalEfficiencyUnits.Trim()))
+                    ClipSB.Append(vbTab & GetCustomDisplayUnit(PERCENT_UNITS, NominalEfficiencyUnits.Trim()))
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
             Case PumpParams.ppNominalNPSH
                 If UnitsExist(NominalNPSHUnits) Then
                     ClipSB.Append(vbTab & ToSTR(NominalNPSH))
-                    ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufAxialLength, NominalNPSHUnits.Trim()))
+                    ClipSB.Append(vbTab & GetCustomDisplayUnit(LENGTH_UNITS, NominalNPSHUnits.Trim()))
                 Else
                     ClipSB.Append(vbTab & vbTab)
                 End If
@@ -374,7 +374,7 @@ Partial Friend Class Pump
                         ' separated by a space.
                         ClipSB.Append(vbTab & ToSTR(ImpellerRatio * 100) & "%")
                     ElseIf CurrentConfig >= 1 Then
-                        ClipSB.Append(vbTab & ToSTR(ImpellerSize) & " " & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufLength, PumpConfig(CurrentConfig).ImpellerDiaUnits))
+                        ClipSB.Append(vbTab & ToSTR(ImpellerSize) & " " & GetCustomDisplayUnit(LENGTH_UNITS, PumpConfig(CurrentConfig).ImpellerDiaUnits))
                     Else
                         ClipSB.Append(vbTab)
                     End If
@@ -515,7 +515,7 @@ Partial Friend Class Pump
                             ClipSB.Append("See Configuration" & vbTab)
                         Else
                             ClipSB.Append(vbTab & ToSTR(SlurryDerateImpellerSize))
-                            ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufLength, SlurryDerateImpellerSizeUnits.Trim()))
+                            ClipSB.Append(vbTab & GetCustomDisplayUnit(LENGTH_UNITS, SlurryDerateImpellerSizeUnits.Trim()))
                         End If
                     Else
                         ClipSB.Append(vbTab & vbTab)
@@ -563,7 +563,7 @@ Partial Friend Class Pump
                 If SubmergedPumpSurfaceType = SubmergedPumpSurfaceTypeEnum.SurfaceConditions Then
                     If SubmergedPump And UnitsExist(SubmergedPumpDepthUnits) Then
                         ClipSB.Append(vbTab & ToSTR(SubmergedPumpDepth))
-                        ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufAxialLength, SubmergedPumpDepthUnits.Trim()))
+                        ClipSB.Append(vbTab & GetCustomDisplayUnit(LENGTH_UNITS, SubmergedPumpDepthUnits.Trim()))
                     Else
                         ClipSB.Append(vbTab & vbTab)
                     End If
@@ -576,7 +576,7 @@ Partial Friend Class Pump
                 If Output_Mod.IsHeatTransferModeled() Then
                     If SubmergedPump And UnitsExist(SubmergedPumpTemperatureUnits) Then
                         ClipSB.Append(vbTab & ToSTR(SubmergedPumpTemperature))
-                        ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufTemperature, SubmergedPumpTemperatureUnits.Trim()))
+                        ClipSB.Append(vbTab & GetCustomDisplayUnit(TEMPERATURE_UNITS, SubmergedPumpTemperatureUnits.Trim()))
                     Else
                         ClipSB.Append(vbTab & vbTab)
                     End If
@@ -595,7 +595,7 @@ Partial Friend Class Pump
                 If PumpCategory = PumpCategoryEnum.pcProducerGas Then
                     If UnitsExist(InertiaUnits) Then
                         ClipSB.Append(vbTab & ToSTR(Inertia))
-                        ClipSB.Append(vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufMomentOfInertia, InertiaUnits.Trim()))
+                        ClipSB.Append(vbTab & GetCustomDisplayUnit(INERTIA_UNITS, InertiaUnits.Trim()))
                     Else
                         ClipSB.Append(vbTab & vbTab)
                     End If
@@ -898,7 +898,7 @@ Partial Friend Class Pump
                 ElseIf PumpCategory = PumpCategoryEnum.CompressorMap Then
                     ' Compressor maps always use the stored reference inlet values, whatever
                     ' RefInletConditionsType holds.
-                    ClipSB.Append(vbTab & RefInletPressure.ToString() & vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufPressure, RefInletPressureUnits))
+                    ClipSB.Append(vbTab & RefInletPressure.ToString() & vbTab & GetCustomDisplayUnit(PRESSURE_UNITS, RefInletPressureUnits))
                     ClipSB.Append(vbTab & RefInletTemperature.ToString() & vbTab & GetCustomDisplayUnit(UnitsFamily.ufTemperature, RefInletTemperatureUnits))
                 Else
                     ClipSB.Append(vbTab & "N/A" & vbTab & "N/A" & vbTab & "N/A" & vbTab & "N/A")
@@ -926,7 +926,7 @@ Partial Friend Class Pump
                     ' Only double-acting cylinders have a rod diameter. Single-acting ones get two
                     ' "N/A" cells so the valve angle columns keep their place.
                     If PD_CylindersAreDoubleActing = True Then
-                        ClipSB.Append(vbTab & PD_RodDiameter & vbTab & GetCustomDisplayUnit(Units_Mod.UnitsFamily.ufLength, PD_RodDiameterUnits))
+                        ClipSB.Append(vbTab & PD_RodDiameter & vbTab & GetCustomDisplayUnit(LENGTH_UNITS, PD_RodDiameterUnits))
                     Else
                         ClipSB.Append(vbTab & "N/A" & vbTab & "N/A")
                     End If

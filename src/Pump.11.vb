@@ -262,7 +262,7 @@ Partial Friend Class Pump
                             For PumpModCounter As Integer = 0 To 4
                                 If PumpModCounter <> 0 Then tempStr = tempStr & ", "
                                 If PumpModCounter <= .NumNPSHCurveFitConsts Then
-                                    tempStr = tempStr & ToSTR(.NPSHCurveFitConst(PumpModCounter))
+                                    tempStr = tempStr & ToSTR(.NPSHCurveFitConstant(PumpModCounter))
                                 Else
                                     tempStr = tempStr & "0"
                                 End If

@@ -68,7 +68,7 @@ Partial Friend Class Pump
                 ' while X takes the preferred discharge head units.
                 .ResetNumYGroups(1)
                 .XUnits = ComponentData.ParameterData.PreferredUnits(JctData.TransientDataType.DischargeHead) 'need to set this UOM
-                .set_YUnits(1, "None")
+                .YUnits(1) = "None"
             End With
         End If
 	End Sub
@@ -165,12 +165,12 @@ Partial Friend Class Pump
         mvarMotorEfficiency = New RawDataSet
         With mvarMotorEfficiency
             .XUnits = "None"
-            .set_YUnits(1, "None")
+            .YUnits(1) = "None"
         End With
         mvarVFDEfficiency = New RawDataSet
         With mvarVFDEfficiency
             .XUnits = "None"
-            .set_YUnits(1, "None")
+            .YUnits(1) = "None"
         End With
         FourQuadSource = 0 'C1. Now changed to being a config propery instead of a pump property to better conform 'to standard code D.A.
         NumAngleIncr = 0
@@ -181,8 +181,8 @@ Partial Friend Class Pump
         With FourQuadData
             .ResetNumYGroups(2)
             .XUnits = "None"
-            .set_YUnits(1, "None")
-            .set_YUnits(2, "None")
+            .YUnits(1) = "None"
+            .YUnits(2) = "None"
         End With
         FourQuadAutomaticSelection = False
         PumpCQ = 1
@@ -294,7 +294,7 @@ Partial Friend Class Pump
             With mvarTransientData(i)
                 .ResetNumYGroups(1)
                 .XUnits = ParameterData.PreferredUnits(24) 'need to set this UOM
-                .set_YUnits(1, "None")
+                .YUnits(1) = "None"
             End With
             mvarEventParameter(i) = -1
             mvarEventOperator(i) = -1

@@ -246,7 +246,7 @@ Partial Friend Class Pump
 
 	Private Sub Class_Initialize_Renamed()
 		'Save the Junction type text for future reference
-		JctTypeName = JunctionTypeText(GlobalDeclarations.JctType.Pump)
+		JctTypeName = JunctionTypeText(JctType.Pump)
 
 		'Set defaults for pipe array sizes
 		mvarMaxNumPipes = 2

@@ -376,7 +376,7 @@ Partial Friend Class Pump
                         For icount = 0 To .NumNPSHCurveFitConsts - 1
                             ' Polynomial sum of c(i)*Q^i. With coefficients 5 and 0.01 and Q =
                             ' 200, the result is 5 + 2 = 7.
-                            OutVal += .CurveFitCoeff(icount) * Flowrate ^ icount
+                            OutVal += .NPSHCurveFitConstant(icount) * Flowrate ^ icount
                         Next
                     Case PumpCurveFittingTypeEnum.PumpCurveFittingTypeRaw
                         'Determine Raw Data Index

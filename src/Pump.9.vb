@@ -233,9 +233,9 @@ Partial Friend Class Pump
                 If .EfficiencyDataExists = True Then
 
                     Select Case PowerType
-                        Case PumpConfig.pumpUnitsCons.pumpUnitsInput
+                        Case CodeBase.PumpConfig.pumpUnitsCons.pumpUnitsInput
                             Select Case .EffCurveFitType
-                                Case PumpConfig.effcurveSourceCons.effCurveEquation
+                                Case CodeBase.PumpConfig.effcurveSourceCons.effCurveEquation
                                     ' The efficiency is a polynomial in flow, c0 + c1*Q +
                                     ' c2*Q^2 and so on. For example, constants 10, 2 and -0.01
                                     ' at Q 50 give 10+100-25 = 85.
@@ -243,7 +243,7 @@ Partial Friend Class Pump
                                         CalcEfficiency = CalcEfficiency + .EffCurveFitConstant(ppoint) * Math.Pow(Flowrate, ppoint)
                                     Next ppoint
 
-                                Case PumpConfig.effcurveSourceCons.effCurveData  'Raw data=true
+                                Case CodeBase.PumpConfig.effcurveSourceCons.effCurveData  'Raw data=true
 
                                     'Use this raw data
                                     HP = Flowrate
@@ -259,7 +259,7 @@ Partial Friend Class Pump
                             'Efficiency curve fit is in % , convert to a decimal
                             CalcEfficiency = (CalcEfficiency * Convert_To_Decimal(PowerUnits)) * 100.0#
 
-                        Case PumpConfig.pumpUnitsCons.pumpUnitsPressure
+                        Case CodeBase.PumpConfig.pumpUnitsCons.pumpUnitsPressure
                             ' CalcPower for a config with efficiency data and pressure power
                             ' type reads the power curve directly and never calls
                             ' CalcEfficiency. This branch therefore does not recurse.
@@ -273,7 +273,7 @@ Partial Friend Class Pump
 
                             ' Standard flow converts straight to mass flow. Volume flow goes
                             ' through CFS times density, so 2 cfs at 0.07 gives 0.14.
-                            If FlowType = PumpConfig.pumpFlowStd Then
+                            If FlowType = CodeBase.PumpConfig.pumpFlowStd Then
                                 tmpUK = Flowrate * Convert_To_lbm_s(FlowUnits, -1, -1)
                             Else
                                 tmpUK = Flowrate * Convert_To_CFS(FlowUnits) * tmpDensity
@@ -370,13 +370,13 @@ Partial Friend Class Pump
                     tmpEfficiency = 100        'Assume 100% efficient unless efficiency data has already been input
                     ' Without efficiency data the input-units path is forced, with 100 as the
                     ' efficiency.
-                    tmpPtype = PumpConfig.pumpUnitsCons.pumpUnitsInput
+                    tmpPtype = CodeBase.PumpConfig.pumpUnitsCons.pumpUnitsInput
                 Else
                     tmpPtype = PowerType
 
                 End If
                 Select Case tmpPtype
-                    Case PumpConfig.pumpUnitsCons.pumpUnitsInput
+                    Case CodeBase.PumpConfig.pumpUnitsCons.pumpUnitsInput
                         If tmpEfficiency = 0 Then
                             ' tmpEfficiency is still 0 only when efficiency data exists.
                             ' CalcEfficiency's input-units branch does not call CalcPower, so
@@ -386,10 +386,10 @@ Partial Friend Class Pump
 
                         ' A FlowType other than volume or standard leaves uk2 at 0.
                         Select Case FlowType
-                            Case PumpConfig.pumpFlowVol
+                            Case CodeBase.PumpConfig.pumpFlowVol
                                 'Flow has to be lbm/sec
                                 uk2 = Flowrate * Convert_To_CFS(FlowUnits) * tmpDensity 'Convert to lb/sec
-                            Case PumpConfig.pumpFlowStd
+                            Case CodeBase.PumpConfig.pumpFlowStd
                                 uk2 = Flowrate * Convert_To_lbm_s(FlowUnits, -1, -1)
                         End Select
 
@@ -401,18 +401,18 @@ Partial Friend Class Pump
                         Else
                             CalcPower = 0
                         End If
-                    Case PumpConfig.pumpUnitsCons.pumpUnitsPressure
+                    Case CodeBase.PumpConfig.pumpUnitsCons.pumpUnitsPressure
 
                         ' In pressure units the power is read straight from the curve, using
                         ' the same polynomial or data form as efficiency.
                         Select Case .EffCurveFitType
 
-                            Case PumpConfig.effcurveSourceCons.effCurveEquation
+                            Case CodeBase.PumpConfig.effcurveSourceCons.effCurveEquation
                                 For ppoint = 0 To .NumEffCurveFitConsts - 1
                                     CalcPower = CalcPower + .EffCurveFitConstant(ppoint) * Math.Pow(Flowrate, ppoint)
                                 Next ppoint
 
-                            Case PumpConfig.effcurveSourceCons.effCurveData  'Raw data=true
+                            Case CodeBase.PumpConfig.effcurveSourceCons.effCurveData  'Raw data=true
 
                                 'Use this raw data
                                 tmpSngX = Flowrate
@@ -537,11 +537,11 @@ Partial Friend Class Pump
                     Exit Sub
                 End If
                 ' The pressure power type is skipped while LoadFlag is set.
-                If PowerType = PumpConfig.pumpUnitsCons.pumpUnitsPressure And LoadFlag = True Then
+                If PowerType = CodeBase.PumpConfig.pumpUnitsCons.pumpUnitsPressure And LoadFlag = True Then
                     Exit Sub
                 End If
 
-                If PowerType = PumpConfig.pumpUnitsCons.pumpUnitsInput And .EffCurveFitType = PumpConfig.effcurveSourceCons.effCurveData Then
+                If PowerType = CodeBase.PumpConfig.pumpUnitsCons.pumpUnitsInput And .EffCurveFitType = CodeBase.PumpConfig.effcurveSourceCons.effCurveData Then
                     ppoint = RawDataManager.GetDataSetIndex(.RawDataFileName)
                     If ppoint > 0 Then
                         If RawDataManager(ppoint).NumDataPoints > 1 Then
@@ -549,7 +549,7 @@ Partial Friend Class Pump
                         End If
                     End If
 
-                ElseIf PowerType = PumpConfig.pumpUnitsCons.pumpUnitsInput And .EffCurveFitType = PumpConfig.effcurveSourceCons.effCurveEquation Then 'Equation
+                ElseIf PowerType = CodeBase.PumpConfig.pumpUnitsCons.pumpUnitsInput And .EffCurveFitType = CodeBase.PumpConfig.effcurveSourceCons.effCurveEquation Then 'Equation
                     ' The arrays have NumEffCurveFitConsts+1 and NumCurveFitConsts+1 slots.
                     ' Only indexes 0 to N-1 are filled.
                     Dim effCoefs(.NumEffCurveFitConsts) As Single
@@ -583,7 +583,7 @@ Partial Friend Class Pump
                     ' MaxEfficiency is ByRef and reaches the caller.
                     MaxEfficiency = CalcEfficiency(LocalConfig, mvarBEP_Flow, tmpDensity)
                 Else 'Power type is efficiency and we dont have custom data
-                    If .EffCurveFitType = PumpConfig.effcurveSourceCons.effCurveEquation Then
+                    If .EffCurveFitType = CodeBase.PumpConfig.effcurveSourceCons.effCurveEquation Then
                         Dim effCoefs(.NumEffCurveFitConsts) As Single
                         Dim curvecoefs(.NumCurveFitConsts) As Single
                         For ppoint = 0 To .NumEffCurveFitConsts - 1

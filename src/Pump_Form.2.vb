@@ -190,6 +190,7 @@ Partial Friend Class Pump_Form
 		Size = New System.Drawing.Size(868, 737)
 	End Sub
 
+	Private afm As Boolean
 	'Form overrides dispose to clean up the component list.
 	<System.Diagnostics.DebuggerNonUserCode()>
 	Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

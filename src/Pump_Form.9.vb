@@ -464,10 +464,10 @@ Partial Friend Class Pump_Form
                         CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodGodleskiEtAl)
                     Case GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodReviewBased
                         CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodReviewBased)
-                    Case GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodNotSpecified
-                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodNotSpecified)
-                    Case GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodUserEntered
-                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.slurryderatemethodUserEntered)
+                    Case GlobalDeclarations.slurryderatemethodEnum.SlurryDerateMethodNone
+                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.SlurryDerateMethodNone)
+                    Case GlobalDeclarations.slurryderatemethodEnum.SlurryDerateMethodUser
+                        CMB_DeratingMethod.SelectedIndex = CMB_DeratingMethod.RENVEVIAListGetIndex(GlobalDeclarations.slurryderatemethodEnum.SlurryDerateMethodUser)
                 End Select
 
                 ' Impeller, efficiency and fines derating values are only loaded in settling
@@ -477,7 +477,7 @@ Partial Friend Class Pump_Form
                     ClearOptions(FRM_DeratingData)
                     ClearOptions(FRM_EffDerating)
                     'load FRm_DeratingData data
-                    If .SlurryDerateMethod = slurryderatemethodEnum.slurryderatemethodGodleskiEtAl Or .SlurryDerateMethod = slurryderatemethodEnum.slurryderatemethodNotSpecified Or .SlurryDerateMethod = slurryderatemethodEnum.slurryderatemethodReviewBased Then
+                    If .SlurryDerateMethod = slurryderatemethodEnum.slurryderatemethodGodleskiEtAl Or .SlurryDerateMethod = slurryderatemethodEnum.SlurryDerateMethodNone Or .SlurryDerateMethod = slurryderatemethodEnum.slurryderatemethodReviewBased Then
 
                         Select Case .SlurryDerateImpellerLink
                             Case slurryderateImpellerLinkEnum.slurryderateLinkToPumpCurve
@@ -517,7 +517,7 @@ Partial Friend Class Pump_Form
                 End If
                 ' User-entered factors are loaded in every slurry mode. A zero or negative factor
                 ' shows blank.
-                If FormJctObj.JPump.SlurryDerateMethod = slurryderatemethodEnum.slurryderatemethodUserEntered Then
+                If FormJctObj.JPump.SlurryDerateMethod = slurryderatemethodEnum.SlurryDerateMethodUser Then
 
                     If .UserPumpCH <= 0 Then
                         TXT_UserHeadDerating.Text = ""

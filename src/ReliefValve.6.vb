@@ -177,7 +177,7 @@ Partial Friend Class ReliefValve
 							' The table is looked up in the raw data manager by the junction's
 							' RawDataFileName. When there is no match, only the constants text is
 							' returned.
-							obj = ComponentData.RawDataManager.Item(ComponentData.RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
+							obj = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
 							If obj Is Nothing Then
 								GetMDParameterValue = xstr
 							Else
@@ -206,7 +206,7 @@ Partial Friend Class ReliefValve
 							' than the three handled here return Nothing.
 							If VariableDataType = 1 Then
 								Dim obj As RawDataSet
-								obj = ComponentData.RawDataManager.Item(ComponentData.RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
+								obj = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
 								If obj Is Nothing Then
 									GetMDParameterValue = "Undefined"
 								Else

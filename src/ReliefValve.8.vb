@@ -349,7 +349,7 @@ Partial Friend Class ReliefValve
                     If Not EmptyString(JctObj(ParentJctIndex).RawDataFileName) Then
                         If ComponentData.RawDataManager IsNot Nothing Then
                             iTemp = ComponentData.RawDataManager.GetDataSetIndex(JctObj(ParentJctIndex).RawDataFileName)
-                            With ComponentData.RawDataManager.Item(iTemp)
+                            With ComponentData.RawDataManager(iTemp)
                                 OverPressure = .XValue(.NumDataPoints)
                                 OverPressureUnits = .XUnits
                             End With

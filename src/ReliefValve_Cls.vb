@@ -767,7 +767,7 @@ Partial Friend Class ReliefValve
             ClearAllJctTypeMDParams()
             With mvarMDStore
                 For CurrCount = 1 To .NumElements
-                    SetJctTypeMDParam(.Item_Renamed(CurrCount), True)
+                    SetJctTypeMDParam(.Element(CurrCount), True)
                 Next
             End With
         End If

@@ -99,7 +99,7 @@ Partial Friend Class ReliefValve_Form
 			LBL_BackPressure.Enabled = True
 			TXT_BackPressure.Enabled = True
 			CMB_BackPressureUnits.Enabled = True
-			CommonControls.EnableTextBox(TXT_BackPressure)
+			CommonControls.EnableTextBox(TXT_BackPressure, True)
 			Call Units_Mod.Load_Pressure_Units(CMB_BackPressureUnits)
 			
 			If CommonControls.Change_ComboBox_ListIndex(CMB_PressureUnits, PreviousPressureUnits) Then TXT_Pressure.Text = Pressure
@@ -146,7 +146,7 @@ Partial Friend Class ReliefValve_Form
 			' the back pressure unit list.
 			If CommonControls.Change_ComboBox_ListIndex(CMB_PressureUnits, PreviousPressureUnits) Then TXT_Pressure.Text = Pressure
 			OPT_PressureControlType_Pressure.Checked = True
-			CommonControls.EnableControlsInContainer(Me, FRM_ExitPressure, , , True)
+			CommonControls.EnableControlsInContainer(Me, FRM_ExitPressure, True, , True)
 			
 			If HighlightOn Then
 				ToggleHighlightTwice()
@@ -212,7 +212,7 @@ Partial Friend Class ReliefValve_Form
 		CMB_IDUnits.Visible = True
 		
 		BTN_ConstantsArrow.Enabled = False
-		CommonControls.EnableControlsInContainer(Me, FRM_RestrictedArea, , , True)
+		CommonControls.EnableControlsInContainer(Me, FRM_RestrictedArea, True, , True)
 		
 		' A loss of exactly "0" is shown as an empty box rather than a zero value.
 		If TXT_Loss.Text = "0" Then TXT_Loss.Text = ""
@@ -300,7 +300,7 @@ Partial Friend Class ReliefValve_Form
 		CMB_IDUnits.Visible = True
 		
 		BTN_ConstantsArrow.Enabled = False
-		CommonControls.EnableControlsInContainer(Me, FRM_RestrictedArea, , , True)
+		CommonControls.EnableControlsInContainer(Me, FRM_RestrictedArea, True, , True)
 		
 		If TXT_Loss.Text = "0" Then TXT_Loss.Text = ""
 		If IsAutomatedSizingUsedAny() Then
@@ -371,7 +371,7 @@ Partial Friend Class ReliefValve_Form
 		CMB_IDUnits.Visible = True
 		FRM_Cv_Xt.Text = "Valve Cv/xT Data"
 		
-		CommonControls.EnableControlsInContainer(Me, FRM_RestrictedArea, , , True)
+		CommonControls.EnableControlsInContainer(Me, FRM_RestrictedArea, True, , True)
 		
 		If TXT_Loss.Text = "0" Then TXT_Loss.Text = ""
 		TAB_Curve_Graph.TabVisible = True
@@ -458,7 +458,7 @@ Partial Friend Class ReliefValve_Form
 		CMB_IDUnits.Visible = True
 		FRM_Cv_Xt.Text = "Valve Kv/xT Data"
 		
-		CommonControls.EnableControlsInContainer(Me, FRM_RestrictedArea, , , True)
+		CommonControls.EnableControlsInContainer(Me, FRM_RestrictedArea, True, , True)
 		
 		If TXT_Loss.Text = "0" Then TXT_Loss.Text = ""
 		TAB_Curve_Graph.TabVisible = True

@@ -37,13 +37,13 @@ Partial Friend Class ReliefValve_Form
             Return Nothing
         End If
         ' Both values go through the same branch so they are compared on one basis: feet of head
-        ' when Head is chosen, otherwise the unit ConvertPressure returns.
+        ' when Head is chosen, otherwise psia.
         If OPT_PressureControlType_Head.Checked Then
             BlowdownPressureInValidUnits = (CSingle(TXT_BlowdownPressure.Text) * Convert_To_Feet(CMB_BlowdownPressureUnits.Text))
             pressureInValidUnits = (CSingle(TXT_Pressure.Text) * Convert_To_Feet(CMB_PressureUnits.Text))
         Else
-            BlowdownPressureInValidUnits = ConvertPressure(CSingle(TXT_BlowdownPressure.Text), CMB_BlowdownPressureUnits.Text)
-            pressureInValidUnits = ConvertPressure(CSingle(TXT_Pressure.Text), CMB_PressureUnits.Text)
+            BlowdownPressureInValidUnits = ConvertPressure(CSingle(TXT_BlowdownPressure.Text), CMB_BlowdownPressureUnits.Text, "psia")
+            pressureInValidUnits = ConvertPressure(CSingle(TXT_Pressure.Text), CMB_PressureUnits.Text, "psia")
         End If
         ' Equal values pass. Only a blowdown above the set pressure is reported.
         If BlowdownPressureInValidUnits > pressureInValidUnits AndAlso Not String.IsNullOrEmpty(TXT_BlowdownPressure.Text) AndAlso Not String.IsNullOrEmpty(TXT_Pressure.Text) Then
@@ -69,8 +69,8 @@ Partial Friend Class ReliefValve_Form
             BlowdownPressureInValidUnits = (CSingle(TXT_BlowdownPressure.Text) * Convert_To_Feet(CMB_BlowdownPressureUnits.Text))
             backPressureInValidUnits = (CSingle(TXT_BackPressure.Text) * Convert_To_Feet(CMB_BackPressureUnits.Text))
         Else
-            BlowdownPressureInValidUnits = ConvertPressure(CSingle(TXT_BlowdownPressure.Text), CMB_BlowdownPressureUnits.Text)
-            backPressureInValidUnits = ConvertPressure(CSingle(TXT_BackPressure.Text), CMB_BackPressureUnits.Text)
+            BlowdownPressureInValidUnits = ConvertPressure(CSingle(TXT_BlowdownPressure.Text), CMB_BlowdownPressureUnits.Text, "psia")
+            backPressureInValidUnits = ConvertPressure(CSingle(TXT_BackPressure.Text), CMB_BackPressureUnits.Text, "psia")
         End If
         ' Equality fails here: blowdown must be strictly above the exit pressure.
         If BlowdownPressureInValidUnits <= backPressureInValidUnits AndAlso Not String.IsNullOrEmpty(TXT_BlowdownPressure.Text) AndAlso Not String.IsNullOrEmpty(TXT_BackPressure.Text) Then
@@ -91,8 +91,8 @@ Partial Friend Class ReliefValve_Form
                 OverPressureInValidUnits = (CSingle(TXT_Overpressure.Text) * Convert_To_Feet(CMB_OverpressureUnits.Text))
                 BlowdownPressureInValidUnits = (CSingle(TXT_BlowdownPressure.Text) * Convert_To_Feet(CMB_BlowdownPressureUnits.Text))
             Else
-                OverPressureInValidUnits = ConvertPressure(CSingle(TXT_Overpressure.Text), CMB_OverpressureUnits.Text)
-                BlowdownPressureInValidUnits = ConvertPressure(CSingle(TXT_BlowdownPressure.Text), CMB_BlowdownPressureUnits.Text)
+                OverPressureInValidUnits = ConvertPressure(CSingle(TXT_Overpressure.Text), CMB_OverpressureUnits.Text, "psia")
+                BlowdownPressureInValidUnits = ConvertPressure(CSingle(TXT_BlowdownPressure.Text), CMB_BlowdownPressureUnits.Text, "psia")
             End If
             ' Overpressure must be strictly above blowdown, so equal values are reported.
             If Not String.IsNullOrEmpty(TXT_Overpressure.Text) And OverPressureInValidUnits <= BlowdownPressureInValidUnits Then
@@ -120,8 +120,8 @@ Partial Friend Class ReliefValve_Form
             lowValInValidUnits = (CSingle(TXT_RemoteSetpoint_Low.Text) * Convert_To_Feet(CMB_RemoteSetpointUnits_Low.Text))
             highValInValidUnits = (CSingle(TXT_RemoteSetpoint_High.Text) * Convert_To_Feet(CMB_RemoteSetpointUnits_High.Text))
         Else
-            lowValInValidUnits = ConvertPressure(CSingle(TXT_RemoteSetpoint_Low.Text), CMB_RemoteSetpointUnits_Low.Text)
-            highValInValidUnits = ConvertPressure(CSingle(TXT_RemoteSetpoint_High.Text), CMB_RemoteSetpointUnits_High.Text)
+            lowValInValidUnits = ConvertPressure(CSingle(TXT_RemoteSetpoint_Low.Text), CMB_RemoteSetpointUnits_Low.Text, "psia")
+            highValInValidUnits = ConvertPressure(CSingle(TXT_RemoteSetpoint_High.Text), CMB_RemoteSetpointUnits_High.Text, "psia")
         End If
         ' Equal setpoints are reported, because High must be strictly greater than Low.
         If lowValInValidUnits >= highValInValidUnits Then

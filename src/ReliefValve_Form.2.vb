@@ -24,6 +24,7 @@ Partial Friend Class ReliefValve_Form
         InitializeComponent()
     End Sub
 
+    Private isReady As Boolean
     'Form overrides dispose to clean up the component list.
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
         If Disposing Then

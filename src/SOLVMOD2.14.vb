@@ -378,10 +378,10 @@ Partial Module SOLVMOD2
                                                 'K=k2/Q(head at s1)/speed) for third quadrant
                                                 'Solve in third quadrant
                                                 'Negative head multiplied by negative flow cancel each other
-                                                JctConstant(j, ipipe) = ConvertPressure(.PumpConfig(.CurrentConfig).CurveFitConstant(ipipe), .PressureUnits) / Convert_To_CFS(.FlowUnits) ^ ipipe * .Speed ^ (2 - ipipe)
+                                                JctConstant(j, ipipe) = .PumpConfig(.CurrentConfig).CurveFitConstant(ipipe) * Convert_To_psid(.PressureUnits) / Convert_To_CFS(.FlowUnits) ^ ipipe * .Speed ^ (2 - ipipe)
                                             Case PumpFlowTypeEnum.MASSFLOW
                                                 'K is scaled to GPM and not RPM
-                                                JctConstant(j, ipipe) = ConvertPressure(.PumpConfig(.CurrentConfig).CurveFitConstant(ipipe), .PressureUnits) / Convert_To_lbm_s(.FlowUnits) ^ ipipe * .Speed ^ (2 - ipipe)
+                                                JctConstant(j, ipipe) = .PumpConfig(.CurrentConfig).CurveFitConstant(ipipe) * Convert_To_psid(.PressureUnits) / Convert_To_lbm_s(.FlowUnits) ^ ipipe * .Speed ^ (2 - ipipe)
                                         End Select
                                 End Select
                             Next ipipe

@@ -478,9 +478,7 @@ Partial Module SOLVMOD2
 
         Loop Until Delta < Err Or I > SolutionData.Max_Local_Iterations
 
-        ' This call uses ChangedAlotDouble's default tolerance, unlike the 0.000005 used for the
-        ' other values.
-        If Not ChangedAlotDouble(M1, M1Prev) Then
+        If Not ChangedAlotDouble(M1, M1Prev, 0.000005) Then
             M1 = M1Prev
             If Not ChangedAlotDouble(To1, ToPrev, 0.000005) Then To1 = ToPrev
             If Not ChangedAlotDouble(T1, T1Prev, 0.000005) Then T1 = T1Prev
@@ -621,7 +619,7 @@ Partial Module SOLVMOD2
 
         End If
 
-        If Not ChangedAlotDouble(M1, M1Prev) Then
+        If Not ChangedAlotDouble(M1, M1Prev, 0.000005) Then
             M1 = M1Prev
             If Not ChangedAlotDouble(To1, ToPrev, 0.000005) Then To1 = ToPrev
             If Not ChangedAlotDouble(T1, T1Prev, 0.000005) Then T1 = T1Prev

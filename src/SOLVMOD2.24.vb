@@ -58,8 +58,8 @@ Partial Module SOLVMOD2
                 friction_factor = f_factor(Pipe, Mdot_pipe, Re_Arrow(Pipe, Mdot_pipe, T1, P1))
                 ' Spreads the fitting K over the pipe length so that KL_D * L / D = f * L / D + K.
                 ' Example: f = 0.02, L/D = 500 and K = 2 give FT = 10 + 2 = 12.
-                KL_D = friction_factor + GetPipeKFactor(Pipe) * .get_IDFeet(diaChangeEnum.diaSolverReduced) / .LengthTotalFeet
-                FT = KL_D * .LengthTotalFeet / .get_IDFeet(diaChangeEnum.diaSolverReduced)
+                KL_D = friction_factor + GetPipeKFactor(Pipe) * .IDFeet(diaChangeEnum.diaSolverReduced) / .LengthTotalFeet
+                FT = KL_D * .LengthTotalFeet / .IDFeet(diaChangeEnum.diaSolverReduced)
             End With
 
             'find M2, Isothermal flow calculation
@@ -84,10 +84,10 @@ Partial Module SOLVMOD2
             'find P2...adjust from the results from pressure drop @ M1 = 0 to get actual value
             P2 = P1 * M1 / M2
 
-            GetPandTStag(Pipe, P2, T2, M2, GAMMA2, PipeObj(Pipe).get_OutputRg(1), Po_2, To_2)
+            GetPandTStag(Pipe, P2, T2, M2, GAMMA2, PipeObj(Pipe).OutputRg(1), Po_2, To_2)
             '(Isothermal flow, so T2 = T1)
             h2s = H_From_T(T2, P2, Pipe)
-            S2 = a_sonic(Pipe, T2, P2, Z1, gamma1, PipeObj(Pipe).get_OutputRg(1))
+            S2 = a_sonic(Pipe, T2, P2, Z1, gamma1, PipeObj(Pipe).OutputRg(1))
             If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
             ' Stagnation enthalpy is static enthalpy plus the kinetic term, with velocity taken as
             ' sound speed S2 times M2.
@@ -98,9 +98,9 @@ Partial Module SOLVMOD2
             If SaveInternalResults Then
 
                 'save the results to the internal pipe external data table
-                SaveInternalPipeResults(0, 0, Pipe, Mdot_pipe, Po_1, To_1, Ho_1, M1, T1, P1, Z1, 0.0#, CSng(friction_factor),,,)
+                SaveInternalPipeResults(0, 0, Pipe, Mdot_pipe, Po_1, To_1, Ho_1, M1, T1, P1, Z1, 0.0#, CSng(friction_factor), 0.0F, 0.0F, 0.0F)
 
-                SaveInternalPipeResults(10, PipeObj(Pipe).LengthTotalFeet, Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, 0.0#, CSng(friction_factor),,,)
+                SaveInternalPipeResults(10, PipeObj(Pipe).LengthTotalFeet, Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, 0.0#, CSng(friction_factor), 0.0F, 0.0F, 0.0F)
             End If
 
         End If
@@ -124,7 +124,7 @@ Partial Module SOLVMOD2
         With SolverLegObj(Leg)
             If (.LegType = SolverLegObject.legtypeEnum.legtypeClosed) Then
                 For LegJ = 0 To .NumJcts - 1
-                    JctIndex = .get_JctIndex(LegJ)
+                    JctIndex = .JctIndex(LegJ)
                     ' The first match is enough: either SpecialCondition = 1, or a type 21
                     ' junction with ValveType 1 and SpecialCondition 0. Later junctions are not
                     ' checked.
@@ -667,20 +667,20 @@ Partial Module SOLVMOD2
             'finds number of pipes flowing toward junction
             For legNum = 1 To .NumLegsAtJct
 
-                LegIndex = .get_LegsAtJct(legNum)
+                LegIndex = .LegsAtJct(legNum)
 
                 'legs are flowing towards the junction, pipe flows away and is not closed
-                If Not (System.Math.Sign(.get_LegsAtJctSigned(legNum)) = System.Math.Sign(SolverLegObj(LegIndex).FlowLeg)) And SolverLegObj(LegIndex).LegType < SolverLegObject.legtypeEnum.legtypeClosed Then
+                If Not (System.Math.Sign(.LegsAtJctSigned(legNum)) = System.Math.Sign(SolverLegObj(LegIndex).FlowLeg)) And SolverLegObj(LegIndex).LegType < SolverLegObject.legtypeEnum.legtypeClosed Then
                     ' A leg with zero flow has sign 0, which never equals the sign of a nonzero
                     ' signed entry, so it counts as flowing out.
                     NumPipesPhysicallyFlowOutOfJct = NumPipesPhysicallyFlowOutOfJct + 1
                     'find exit mach #
-                    If .get_LegsAtJctSigned(legNum) > 0.0# Then
+                    If .LegsAtJctSigned(legNum) > 0.0# Then
                         ' Takes the leg's last pipe for a positive signed entry and its first pipe
                         ' otherwise.
-                        PipeIndex = SolverLegObj(LegIndex).get_LastPipeIndex(False)
+                        PipeIndex = SolverLegObj(LegIndex).LastPipeIndex(False)
                     Else
-                        PipeIndex = SolverLegObj(LegIndex).get_PipeIndex(1)
+                        PipeIndex = SolverLegObj(LegIndex).PipeIndex(1)
                     End If
                 End If
 
@@ -778,12 +778,12 @@ Partial Module SOLVMOD2
                         ' For DX from 0 to LengthTotalFeet, heat is added for that length. A DX
                         ' beyond the pipe is capped at the full length, and a negative DX adds
                         ' none.
-                        Delta_HT = .PipeHeatFlux * DX * .get_Perimeter(diaChangeEnum.diaSolverReduced) * .HTAreaRatio
+                        Delta_HT = .PipeHeatFlux * DX * .Perimeter(diaChangeEnum.diaSolverReduced) * .HTAreaRatio
                         Ho_2 = Ho_1 + Delta_HT / Mdot_pipe
                     ElseIf DX < 0.0 Then
                         Ho_2 = Ho_1
                     ElseIf DX > .LengthTotalFeet Then
-                        Delta_HT = .PipeHeatFlux * .LengthTotalFeet * .get_Perimeter(diaChangeEnum.diaSolverReduced) * .HTAreaRatio 'lbm * (Btu/lbm-F) * (Ft * Ft) * Per = Btu/hour
+                        Delta_HT = .PipeHeatFlux * .LengthTotalFeet * .Perimeter(diaChangeEnum.diaSolverReduced) * .HTAreaRatio 'lbm * (Btu/lbm-F) * (Ft * Ft) * Per = Btu/hour
                         Ho_2 = Ho_1 + Delta_HT / Mdot_pipe
                     End If
 
@@ -833,10 +833,10 @@ Partial Module SOLVMOD2
 
                     Dim T_Wall(6) As Double
                     Dim T_Wall_Delta As Double
-                    CalcWallTemperatureProfile(Pipe, Mdot_pipe, T_Average, P_Average, .AmbientTemperatureDegR, T_Wall, U1_Overall, T_Wall_Delta, H1_internal, H1_external)
+                    CalcWallTemperatureProfile(Pipe, Mdot_pipe, T_Average, P_Average, .AmbientTemperatureDegR, T_Wall, U1_Overall, T_Wall_Delta, H1_internal, H1_external, True)
                     If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
                     'Note: Temperature profile & heat flux model
-                    To_2 = T_Wall_Delta + .AmbientTemperatureDegR - (.AmbientTemperatureDegR - To_1 + T_Wall_Delta) * Exp(-U1_Overall * DX * .get_Perimeter(diaChangeEnum.diaSolverReduced) / (3600.0# * Mdot_pipe * CP1))
+                    To_2 = T_Wall_Delta + .AmbientTemperatureDegR - (.AmbientTemperatureDegR - To_1 + T_Wall_Delta) * Exp(-U1_Overall * DX * .Perimeter(diaChangeEnum.diaSolverReduced) / (3600.0# * Mdot_pipe * CP1))
                     'find heat @ exit, assumes constant temperature profile in pipe section
 
                     'lbm * (Btu/lbm-F) * (Ft * Ft) * Per = Btu/hour
@@ -862,7 +862,7 @@ Partial Module SOLVMOD2
         With PipeObj(Pipe)
 
             'fanning f-factor adjusted to be an overall fL/D, friction factor x length / diameter
-            F1 = f_factor(Pipe, Mdot_pipe, Re_Arrow(Pipe, Mdot_pipe, Avg_D(T1, T2), Avg_D(P1, P2))) + GetPipeKFactor(Pipe) * .get_IDFeet(diaChangeEnum.diaSolverReduced) / .LengthTotalFeet
+            F1 = f_factor(Pipe, Mdot_pipe, Re_Arrow(Pipe, Mdot_pipe, Avg_D(T1, T2), Avg_D(P1, P2))) + GetPipeKFactor(Pipe) * .IDFeet(diaChangeEnum.diaSolverReduced) / .LengthTotalFeet
 
         End With
 
@@ -921,7 +921,7 @@ Partial Module SOLVMOD2
         Mdot_pipe = Abs(Mdot_pipe)
 
         'use initial R for now in case fluid composition changes over length
-        Rg2 = PipeObj(Pipe).get_OutputRg(1)
+        Rg2 = PipeObj(Pipe).OutputRg(1)
 
         'handle heat transfer
         'this could also be done before the call to this routine, done here for simplicity
@@ -948,12 +948,12 @@ Partial Module SOLVMOD2
                 'Calcs set up to do adiabatic and variable heat transfer packages
                 With PipeObj(Pipe)
                     If DX >= 0.0 And DX <= .LengthTotalFeet Then
-                        Delta_HT = .PipeHeatFlux * DX * .get_Perimeter(diaChangeEnum.diaSolverReduced) * .HTAreaRatio
+                        Delta_HT = .PipeHeatFlux * DX * .Perimeter(diaChangeEnum.diaSolverReduced) * .HTAreaRatio
                         Ho_2 = Ho_1 + Delta_HT / Mdot_pipe
                     ElseIf DX < 0.0 Then
                         Ho_2 = Ho_1
                     ElseIf DX > .LengthTotalFeet Then
-                        Delta_HT = .PipeHeatFlux * .LengthTotalFeet * .get_Perimeter(diaChangeEnum.diaSolverReduced) * .HTAreaRatio
+                        Delta_HT = .PipeHeatFlux * .LengthTotalFeet * .Perimeter(diaChangeEnum.diaSolverReduced) * .HTAreaRatio
                         Ho_2 = Ho_1 + Delta_HT / Mdot_pipe
                     End If
                     'adjust for potential energy
@@ -998,11 +998,11 @@ Partial Module SOLVMOD2
                 With PipeObj(Pipe)
                     Dim T_Wall(6) As Double
                     Dim T_Wall_Delta As Double
-                    CalcWallTemperatureProfile(Pipe, Mdot_pipe, T_Average, P_Average, .AmbientTemperatureDegR, T_Wall, U1_Overall, T_Wall_Delta, H1_internal, H1_External)
+                    CalcWallTemperatureProfile(Pipe, Mdot_pipe, T_Average, P_Average, .AmbientTemperatureDegR, T_Wall, U1_Overall, T_Wall_Delta, H1_internal, H1_External, True)
                     If SolverError > SolverErrorEnum.NO_ERRORS Then Exit Sub
 
                     'Note: Temperature profile & heat flux model
-                    To_2 = T_Wall_Delta + .AmbientTemperatureDegR - (.AmbientTemperatureDegR - To_1 + T_Wall_Delta) * Exp(-U1_Overall * DX * .get_Perimeter(diaChangeEnum.diaSolverReduced) / (3600.0# * Mdot_pipe * CP1))
+                    To_2 = T_Wall_Delta + .AmbientTemperatureDegR - (.AmbientTemperatureDegR - To_1 + T_Wall_Delta) * Exp(-U1_Overall * DX * .Perimeter(diaChangeEnum.diaSolverReduced) / (3600.0# * Mdot_pipe * CP1))
                     'find heat @ exit, assumes constant temperature profile in pipe section
 
                     Delta_HT = Mdot_pipe * CP1 * (To_2 - To_1)
@@ -1023,7 +1023,7 @@ Partial Module SOLVMOD2
 
             ' F1 is the friction factor plus K * D / L, evaluated at the average of the end T and
             ' P values. It must therefore follow the outlet update above.
-            F1 = f_factor(Pipe, Mdot_pipe, Re_Arrow(Pipe, Mdot_pipe, Avg_D(T1, T2), Avg_D(P1, P2))) + GetPipeKFactor(Pipe) * .get_IDFeet(diaChangeEnum.diaSolverReduced) / .LengthTotalFeet
+            F1 = f_factor(Pipe, Mdot_pipe, Re_Arrow(Pipe, Mdot_pipe, Avg_D(T1, T2), Avg_D(P1, P2))) + GetPipeKFactor(Pipe) * .IDFeet(diaChangeEnum.diaSolverReduced) / .LengthTotalFeet
 
         End With
 

@@ -187,13 +187,13 @@ Partial Module SOLVMOD2
         Select Case SolverLegObj(Leg).ChokeStatus
             Case ChokeParams.UNCHOKED
                 GetChokeStatusShort = "Not choked"
-            Case ChokeParams.CHOKE_YES_DEP
+            Case ChokeParams.CHOKE_DEPENDENT
                 GetChokeStatusShort = "Choke Dep"
-            Case ChokeParams.CHOKE_YES_INDEP
+            Case ChokeParams.CHOKED_REGULAR
                 GetChokeStatusShort = "Choked"
-            Case ChokeParams.CHOKE_YES_UNIQUE
+            Case ChokeParams.CHOKE_UNIQUE
                 GetChokeStatusShort = "Choke Unique"
-            Case ChokeParams.CHOKE_EXCEED
+            Case ChokeParams.SET_FLOW_EXCEEDS_CHOKED_FLOW
                 GetChokeStatusShort = "Choke Exceed"
         End Select
 

@@ -526,7 +526,7 @@ Partial Module SOLVMOD2
         Dim Damping As Double = 1
         ' UpPipeIndex is ByRef, so passing 0 also sets the caller's variable to the junction's
         ' upstream pipe.
-        If (UpPipeIndex = 0) Then UpPipeIndex = JctObj(JctIndex).PipeIndex(Common_Mod.eJctSidePtrs.Upstream)
+        If (UpPipeIndex = 0) Then UpPipeIndex = JctObj(JctIndex).PipeIndex(eJctSidePtrs.Upstream)
         'Find the choke flow and area
         With PipeObj(UpPipeIndex)
             UpstreamStagPressure = .OutputPressureStag(2)

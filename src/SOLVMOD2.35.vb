@@ -418,7 +418,7 @@ Partial Module SOLVMOD2
             GetFluidPipeJctOutputValues(TempArray, TransObjTypeEnum.TransObjTypeFluidPipeInfo, 56, rowIndex, 0, -1, True)
 
             For pipeIndex As Integer = 1 To MaxPipeIndex
-                PipeObj(pipeIndex).set_OutputConc(rowIndex, TempArray(pipeIndex))
+                PipeObj(pipeIndex).OutputConc(rowIndex) = TempArray(pipeIndex)
             Next
 
             rowIndex += 1
@@ -433,7 +433,7 @@ Partial Module SOLVMOD2
             ' Only positive results overwrite, so a pipe whose upstream output is zero or negative
             ' keeps its earlier Rg.
             If TempArray(pipeIndex) > 0 Then
-                PipeObj(pipeIndex).set_OutputRg(1, TempArray(pipeIndex))
+                PipeObj(pipeIndex).OutputRg(1) = TempArray(pipeIndex)
             End If
         Next
 
@@ -444,7 +444,7 @@ Partial Module SOLVMOD2
         GetPipeOutputVars(TempArray, 196, "None", 0, False, False, -1, True)
         For pipeIndex As Integer = 1 To MaxPipeIndex
             If TempArray(pipeIndex) > 0 Then
-                PipeObj(pipeIndex).set_OutputRg(2, TempArray(pipeIndex))
+                PipeObj(pipeIndex).OutputRg(2) = TempArray(pipeIndex)
             End If
         Next
     End Sub
@@ -503,7 +503,7 @@ Partial Module SOLVMOD2
                 'Make sure there are 2 pipes attached, and there is flow
                 If JctObj(JctIndex).NumberOfPipes <> 2 Then
                     UseSonicConditions = False
-                ElseIf PipeObj(JctObj(JctIndex).get_PipeIndex(1)).OutputFlowPipe = 0 Then
+                ElseIf PipeObj(JctObj(JctIndex).PipeIndex(1)).OutputFlowPipe = 0 Then
                     UseSonicConditions = False
                 End If
             End If
@@ -519,24 +519,24 @@ Partial Module SOLVMOD2
                 Dim DownLocation As Integer
 
                 'Figure out which pipe is upstream based on the user input.
-                If (PipeObj(JctObj(JctIndex).get_PipeIndex(1)).OutputFlowPipe >= 0) Then
+                If (PipeObj(JctObj(JctIndex).PipeIndex(1)).OutputFlowPipe >= 0) Then
                     ' Non-negative flow in the first pipe makes it the upstream pipe. Values are
                     ' then read at its end 2 and at end 1 of the downstream pipe, the ends next to
                     ' the junction.
-                    PipeIndex_Up = JctObj(JctIndex).get_PipeIndex(1)
-                    PipeIndex_Down = JctObj(JctIndex).get_PipeIndex(2)
+                    PipeIndex_Up = JctObj(JctIndex).PipeIndex(1)
+                    PipeIndex_Down = JctObj(JctIndex).PipeIndex(2)
                     UpLocation = 2
                     DownLocation = 1
                 Else
-                    PipeIndex_Up = JctObj(JctIndex).get_PipeIndex(2)
-                    PipeIndex_Down = JctObj(JctIndex).get_PipeIndex(1)
+                    PipeIndex_Up = JctObj(JctIndex).PipeIndex(2)
+                    PipeIndex_Down = JctObj(JctIndex).PipeIndex(1)
                     UpLocation = 1
                     DownLocation = 2
                 End If
 
                 'Pipe Input data is in lbf/in2abs, which needs to be converted into pascals
-                Dim P1 As Single = ConvertPressure(PipeObj(PipeIndex_Up).get_OutputPressureStag(UpLocation), "", "Pascals", -1)
-                Dim P2 As Single = ConvertPressure(PipeObj(PipeIndex_Down).get_OutputPressureStag(DownLocation), "", "Pascals", -1)
+                Dim P1 As Single = ConvertPressure(PipeObj(PipeIndex_Up).OutputPressureStag(UpLocation), "", "Pascals", -1)
+                Dim P2 As Single = ConvertPressure(PipeObj(PipeIndex_Down).OutputPressureStag(DownLocation), "", "Pascals", -1)
 
                 'Pipe input mass flow is in lbm/sec, but needs to be in kg/sec
                 Dim ConvCF As Single
@@ -549,11 +549,11 @@ Partial Module SOLVMOD2
 
                 'Temperature needs to be in Kelvin
                 Dim Temperature_K As Single
-                Temperature_K = ConvertTemperature(PipeObj(PipeIndex_Up).get_OutputTemperatureStatic(UpLocation), "", "deg. K")
+                Temperature_K = ConvertTemperature(PipeObj(PipeIndex_Up).OutputTemperatureStatic(UpLocation), "", "deg. K")
                 Dim MolecularWeight_grams_mol As Single
                 ' Molecular weight is derived from the Rg stored at the junction end of the
                 ' upstream pipe.
-                MolecularWeight_grams_mol = 1.9858532979618 / PipeObj(PipeIndex_Up).get_OutputRg(UpLocation) ' lbm/mol
+                MolecularWeight_grams_mol = 1.9858532979618 / PipeObj(PipeIndex_Up).OutputRg(UpLocation) ' lbm/mol
 
                 ' Sonic needs both the leg status at or past SONIC_OCCURS_HERE and the upstream
                 ' pipe marked as regular choked.

@@ -387,7 +387,7 @@ Partial Friend Class Scenario
               UndefinedLoss = False
               If .LossID(LossIndex) = 0 Then 'the user did not add an ID when creating this coefficent
                 Select Case .LossID(LossIndex)
-                  Case FittingLossItem.addlossCatEnum.Pig, FittingLossItem.addlossCatEnum.Screen, FittingLossItem.addlossCatEnum.Obstruction, FittingLossItem.addlossCatEnum.Orifice, FittingLossItem.addlossCatEnum._ATMOS
+                  Case FittingLossItem.addlossCatEnum.Pig, FittingLossItem.addlossCatEnum.Screen, FittingLossItem.addlossCatEnum.Obstruction, FittingLossItem.addlossCatEnum.addlossCatOrifice, FittingLossItem.addlossCatEnum._ATMOS
                     UndefinedLoss = True
                 End Select
               End If

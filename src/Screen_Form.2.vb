@@ -27,6 +27,7 @@ Partial Friend Class Screen_Form
         InitializeComponent()
     End Sub
 
+    Private ast As Boolean
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
         ' Disposing is True only on an explicit Dispose call, so components are released only

@@ -42,7 +42,7 @@ Partial Friend Class Screen_Form
 
         Dim TabCount As Integer
         SetGridMaxRows(GRD_LossMultiplier, 1)
-        SetFormStyles(Me)
+        SetFormStyles(Me, 0)
 
         ' A screen has a single elevation, so the outlet elevation controls are hidden. The inlet
         ' box is then moved left and its frame shortened to close the gap.

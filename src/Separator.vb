@@ -351,7 +351,7 @@ Friend Class Separator
             ' Put back all the ones that where set
             With mvarMDStore
                 For Index = 1 To .NumElements
-                    SetJctTypeMDParam(.Item(Index), True)
+                    SetJctTypeMDParam(.Element(Index), True)
                 Next Index
             End With
         End If

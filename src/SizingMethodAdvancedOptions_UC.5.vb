@@ -39,7 +39,7 @@ Partial Friend Class SizingMethodAdvancedOptions_UC
             ' and FRM_Constraints stays unlocked. For all other methods, the whole constraints
             ' frame is locked if it is enabled.
             Select Case Method
-                Case optMethodEnum.optMethodGeneticAlgorithm, optMethodEnum.optMethodParticleSwarmOptimization, optMethodEnum.optMethodSimulatedAnnealing, optMethodEnum.optMethodHookeJeeves, optMethodEnum.optMethodDynamicPattern
+                Case optMethodEnum.optMethodGA, optMethodEnum.optMethodParticleSwarm, optMethodEnum.optMethodSimulatedAnnealing, optMethodEnum.optMethodHookeJeeves, optMethodEnum.optMethodDynamicPattern
 
                     TXT_GARandomNumberSeed.ReadOnly = True
                     TXT_ViolatedConstraintTol.ReadOnly = True

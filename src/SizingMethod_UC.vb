@@ -78,10 +78,10 @@ Friend Class SizingMethod_UC
             ' selection can be stored in Method directly.
             If LST_InitialContinuousMethod.Items.Count = 0 Then
                 LST_InitialContinuousMethod.BindStart()
-                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodMMFD, False) & " (MMFD)", optMethodEnum.optMethodMMFD6)
-                If ShowOnlyCommonMethods = False Then LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSLP, False) & " (SLP)", optMethodEnum.optMethodSLP8)
-                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSQP, False) & " (SQP)", optMethodEnum.optMethodSQP7)
-                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodPenalty, False) & " (SU)", optMethodEnum.optMethodPenalty9)
+                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodMMFD, False) & " (MMFD)", optMethodEnum.optMethodGAWithContinuousMMFD)
+                If ShowOnlyCommonMethods = False Then LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSLP, False) & " (SLP)", optMethodEnum.optMethodGAWithContinuousSLP)
+                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodSQP, False) & " (SQP)", optMethodEnum.optMethodGAWithContinuousSQP)
+                LST_InitialContinuousMethod.RENVEVIAListAdd(GetOptimizationMethodText(optMethodEnum.optMethodPenalty, False) & " (SU)", optMethodEnum.optMethodGAWithContinuousMPM)
                 LST_InitialContinuousMethod.BindEnd()
             End If
         End If
@@ -96,7 +96,7 @@ Friend Class SizingMethod_UC
                 Else
                     LST_OptimizationMethod.RENVEVIAListSetSelectedItem(CurrentMethod, True)
                 End If
-            Case optMethodEnum.optMethodMMFD6, optMethodEnum.optMethodSQP7, optMethodEnum.optMethodSLP8, optMethodEnum.optMethodPenalty9
+            Case optMethodEnum.optMethodGAWithContinuousMMFD, optMethodEnum.optMethodGAWithContinuousSQP, optMethodEnum.optMethodGAWithContinuousSLP, optMethodEnum.optMethodGAWithContinuousMPM
                 If OPT_Discrete.Checked = False Then
                     LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodMMFD, True)
                 Else
@@ -146,7 +146,7 @@ Friend Class SizingMethod_UC
                 ' frame height is 257.
                 BTN_SuggestMethod.Top = LST_InitialContinuousMethod.Bottom + 10
                 FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
-            Case optMethodEnum.optMethodMMFD6, optMethodEnum.optMethodSQP7, optMethodEnum.optMethodSLP8, optMethodEnum.optMethodPenalty9
+            Case optMethodEnum.optMethodGAWithContinuousMMFD, optMethodEnum.optMethodGAWithContinuousSQP, optMethodEnum.optMethodGAWithContinuousSLP, optMethodEnum.optMethodGAWithContinuousMPM
                 ' Setting the checkbox here raises CheckedChanged, but that handler exits while
                 ' LoadFlag is set, so the stored continuous variant is not overwritten with MMFD6.
                 LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodGA, True)
@@ -289,7 +289,7 @@ Friend Class SizingMethod_UC
             LST_InitialContinuousMethod.Enabled = True
             ' Checking the box defaults to MMFD6 and stores it at once, so Method is never left as
             ' plain GA while the box is checked.
-            LST_InitialContinuousMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodMMFD6, True)
+            LST_InitialContinuousMethod.RENVEVIAListSetSelectedItem(optMethodEnum.optMethodGAWithContinuousMMFD, True)
             OptimizationData.Method = LST_InitialContinuousMethod.RENVEVIAListSelectedValue()
         Else
             ' Unchecking falls back to the main list selection, which is GA while this checkbox is

@@ -22,7 +22,7 @@ Partial Module SolveMod
         ' Index -1 is multi-scenario mode. The row's object and its transient file come from
         ' MSValveSumOutput and the scenario-to-file map, so the fallback search below is skipped.
         If Index = -1 Then
-            JctIndex = System.Math.Abs(MSValveSumOutput.IDTag(OutputRow))
+            JctIndex = System.Math.Abs(MSValveSumOutput.ObjIndex(OutputRow))
             IDTag = MSValveSumOutput.ObjTypeIndex(OutputRow)
             TransFileIndex = MSOutputTransFileIndex(MSValveSumOutput.MSOutScenIndex(OutputRow))
         Else

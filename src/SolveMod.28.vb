@@ -405,7 +405,7 @@ Partial Module SolveMod
                         RawDataIndex = ComponentData.RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName)
                         ' A data file name that is not found gives K = 0 rather than an error.
                         If RawDataIndex > 0 Then
-                            With ComponentData.RawDataManager.Item(RawDataIndex)
+                            With ComponentData.RawDataManager.RawDataSet(RawDataIndex)
                                 ' note: calling from the solver and returning solver units
                                 Value = .GetInterpolatedValueSolverUnits(FlowVariable, 1, True, 0, False, False, False)
                                 Value = Rho1 * Value

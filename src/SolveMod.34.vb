@@ -236,7 +236,7 @@ Partial Module SolveMod
                         Else
                             TempSingle2 = 0
                         End If
-                        TempArray(i) = ConvertPressure(TempSingle, , Units, TempSingle2)
+                        TempArray(i) = ConvertPressure(TempSingle, "", Units, TempSingle2)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -262,7 +262,7 @@ Partial Module SolveMod
                         Else
                             TempSingle2 = 0
                         End If
-                        TempArray(i) = ConvertPressure(TempSingle, , Units, TempSingle2)
+                        TempArray(i) = ConvertPressure(TempSingle, "", Units, TempSingle2)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -279,7 +279,7 @@ Partial Module SolveMod
                     If ConvertUnits Then
                         ' Cases 15 and 16 pass no ambient pressure to ConvertPressure, unlike
                         ' cases 8 to 14.
-                        TempArray(i) = ConvertPressure(TempSingle, , Units)
+                        TempArray(i) = ConvertPressure(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -294,7 +294,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits Then
-                        TempArray(i) = ConvertPressure(TempSingle, , Units)
+                        TempArray(i) = ConvertPressure(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -343,7 +343,7 @@ Partial Module SolveMod
                 ' Outputs 18, 19 and 142 convert from ConvertPressure's default source unit rather
                 ' than psid. The internal value is negated before scaling, while stored sout
                 ' values are not negated.
-                If ConvertUnits Then TempSingle = ConvertPressure(1, , Units)
+                If ConvertUnits Then TempSingle = ConvertPressure(1, "", Units)
                 For i = StartIndex To EndIndex
                     GetPipeIndexOrValueFromOutFile(Index, i, OutType, TimeStep, UseOutputFile, k, sout)
                     If k > 0 Then
@@ -354,7 +354,7 @@ Partial Module SolveMod
                     End If
                 Next
             Case 19 ' delta p gravity
-                If ConvertUnits Then TempSingle = ConvertPressure(1, , Units)
+                If ConvertUnits Then TempSingle = ConvertPressure(1, "", Units)
                 For i = StartIndex To EndIndex
                     GetPipeIndexOrValueFromOutFile(Index, i, OutType, TimeStep, UseOutputFile, k, sout)
                     If k > 0 Then
@@ -389,7 +389,7 @@ Partial Module SolveMod
                     End If
                 Next
             Case 142 ' delta_p_hydraulic
-                If ConvertUnits Then TempSingle = ConvertPressure(1, , Units)
+                If ConvertUnits Then TempSingle = ConvertPressure(1, "", Units)
                 For i = StartIndex To EndIndex
                     GetPipeIndexOrValueFromOutFile(Index, i, OutType, TimeStep, UseOutputFile, k, sout)
                     If k > 0 Then
@@ -487,7 +487,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits Then
-                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -505,7 +505,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits Then
-                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -523,7 +523,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits Then
-                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -541,7 +541,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits Then
-                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -560,7 +560,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits Then
-                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -580,7 +580,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits Then
-                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -597,8 +597,8 @@ Partial Module SolveMod
                                 ' scale. Example: 600 R and 560 R become 140.33 °F and 100.33 °F,
                                 ' giving 40. In Celsius they become 60.19 and 37.96, giving 22.22.
                                 ' The sign is inlet minus outlet.
-                                TempSingle2 = ConvertTemperature(.OutputTemperatureStag(2), , Units)
-                                TempArray(i) = ConvertTemperature(.OutputTemperatureStag(1), , Units) - TempSingle2
+                                TempSingle2 = ConvertTemperature(.OutputTemperatureStag(2), "", Units)
+                                TempArray(i) = ConvertTemperature(.OutputTemperatureStag(1), "", Units) - TempSingle2
                             Else
                                 TempArray(i) = .OutputTemperatureStag(1) - .OutputTemperatureStag(2)
                             End If
@@ -620,8 +620,8 @@ Partial Module SolveMod
                             If ConvertUnits Then
                                 ' Same as case 38 but on static rather than stagnation
                                 ' temperatures. The sign is again inlet minus outlet.
-                                TempSingle2 = ConvertTemperature(.OutputTemperatureStatic(2), , Units)
-                                TempArray(i) = ConvertTemperature(.OutputTemperatureStatic(1), , Units) - TempSingle2
+                                TempSingle2 = ConvertTemperature(.OutputTemperatureStatic(2), "", Units)
+                                TempArray(i) = ConvertTemperature(.OutputTemperatureStatic(1), "", Units) - TempSingle2
                             Else
                                 TempArray(i) = .OutputTemperatureStatic(1) - .OutputTemperatureStatic(2)
                             End If
@@ -985,7 +985,7 @@ Partial Module SolveMod
                                     End Select
                                 End If
                                 If ConvertUnits Then
-                                    TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                                    TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                                 Else
                                     TempArray(i) = TempSingle
                                 End If
@@ -1047,7 +1047,7 @@ Partial Module SolveMod
                                     TempArray(i) = GetSpecialOutputFlags(3)
                                 Else
                                     If ConvertUnits Then
-                                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                                     Else
                                         TempArray(i) = TempSingle
                                     End If
@@ -1063,7 +1063,7 @@ Partial Module SolveMod
                     Else
                         ' The stored branch converts any real value to Units without checking
                         ' ConvertUnits.
-                        If sout > GetSpecialOutputFlags() Then TempArray(i) = ConvertTemperature(sout, , Units) Else TempArray(i) = sout
+                        If sout > GetSpecialOutputFlags() Then TempArray(i) = ConvertTemperature(sout, "", Units) Else TempArray(i) = sout
                     End If
                 Next
             Case 75  'Acoustic velocity inlet
@@ -1503,7 +1503,7 @@ Partial Module SolveMod
                         If PipeObj(k).HeatTransferModel = HT.Convection Or PipeObj(k).HeatTransferModel = HT.Convection_HeatFlux Or
                         PipeObj(k).HeatTransferModel = HT.CONVECTION_HEATTRACE Or PipeObj(k).HeatTransferModel = HT.BuriedPipe Then
                             If ConvertUnits Then
-                                TempArray(i) = ConvertTemperature(PipeObj(k).AmbientTemperatureDegR, , Units)
+                                TempArray(i) = ConvertTemperature(PipeObj(k).AmbientTemperatureDegR, "", Units)
                             Else
                                 TempArray(i) = PipeObj(k).AmbientTemperatureDegR
                             End If
@@ -1513,7 +1513,7 @@ Partial Module SolveMod
                     Else
                         If sout > GetSpecialOutputFlags() Then
                             If ConvertUnits Then
-                                TempArray(i) = ConvertTemperature(sout, , Units)
+                                TempArray(i) = ConvertTemperature(sout, "", Units)
                             Else
                                 TempArray(i) = sout
                             End If
@@ -1590,7 +1590,7 @@ Partial Module SolveMod
                     ' Conversion is skipped for flag values, so a flag from
                     ' GetSaturationTemperature or the file is returned unchanged.
                     If ConvertUnits And TempSingle > GetSpecialOutputFlags() Then
-                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -1608,7 +1608,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits And TempSingle > GetSpecialOutputFlags() Then
-                        TempArray(i) = ConvertTemperature(TempSingle, , Units)
+                        TempArray(i) = ConvertTemperature(TempSingle, "", Units)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -1963,8 +1963,7 @@ Partial Module SolveMod
                 For i = StartIndex To EndIndex
                     GetPipeIndexOrValueFromOutFile(Index, i, OutType, TimeStep, UseOutputFile, k, sout)
                     If k > 0 Then
-                        ' No location argument is passed here, while case 158 asks for location 2.
-                        TempSingle = GetPAmbientAt(PressureAmbientLocationEnum.UsePipeIndex, k)
+                        TempSingle = GetPAmbientAt(PressureAmbientLocationEnum.UsePipeIndex, k, 1)
                     Else
                         TempSingle = sout
                     End If
@@ -1972,7 +1971,7 @@ Partial Module SolveMod
                         ' The ambient argument is -1 when the ambient pressure itself is
                         ' converted. The pipe pressure cases above pass the ambient value or 0
                         ' instead.
-                        TempArray(i) = ConvertPressure(TempSingle, , Units, -1)
+                        TempArray(i) = ConvertPressure(TempSingle, "", Units, -1)
                     Else
                         TempArray(i) = TempSingle
                     End If
@@ -1986,7 +1985,7 @@ Partial Module SolveMod
                         TempSingle = sout
                     End If
                     If ConvertUnits Then
-                        TempArray(i) = ConvertPressure(TempSingle, , Units, -1)
+                        TempArray(i) = ConvertPressure(TempSingle, "", Units, -1)
                     Else
                         TempArray(i) = TempSingle
                     End If

@@ -25,7 +25,7 @@ Partial Module SolveMod
     Return RetVal
   End Function
 
-  Friend Function GetPAmbientAt(RefLocation As PressureAmbientLocationEnum, PipeIndex As Integer, UpOrDown As Integer, ElevationFT As Single, Optional ByVal UseOutputFromScenario As Integer = 0) As Single
+  Friend Function GetPAmbientAt(RefLocation As PressureAmbientLocationEnum, Optional PipeIndex As Integer = 0, Optional UpOrDown As Integer = 0, Optional ElevationFT As Single = 0, Optional ByVal UseOutputFromScenario As Integer = 0) As Single
     Dim PAmbientAt As Single
 
     If ComponentData.SystemData.AmbientPressureVariation = AmbientPressureVariationEnum.ConstantPressure Then

@@ -321,7 +321,7 @@ Partial Module SolveMod
             Call GetPipeOutputVars(VarData, 9, "", PipeIndex, False, False, , True) '9 is static 2
             PS2 = CSng(VarData(PipeIndex))
             'Get solution status to see if any pipes have reverse flow using the solution information
-            Sta = GetSpecCondAndStatus(ComponentData.objtypesEnum.objtypePipe, PipeIndex, 144)
+            Sta = GetSpecCondAndStatus(ComponentData.objtypesEnum.objtypePipe, PipeIndex, 144, -1)
         Else
             P1 = CSng(uPipe.OutputPressureStag(1))
             P2 = CSng(uPipe.OutputPressureStag(2))

@@ -54,7 +54,7 @@ Partial Module SolveMod
         ' showing a dialog. SolverError is set in both modes.
         If ErrorCount > 0 Then
             If BatchMode = False Then
-                I.ShowData()
+                I.ShowData(0, 0, True)
                 I.ShowDialog()
             Else
                 I.PrintFormToBatchLog(True)
@@ -345,7 +345,7 @@ Partial Module SolveMod
                 If ParameterData.FlowType = 0 Then
                     ' Flow type 0 is volumetric. The pipe flow is divided by the pipe's static
                     ' density before conversion from cfs.
-                    .InitialFlow = .OutputFlowPipe * ConversionNum / DensityStaticInPipe(Pipenum)
+                    .InitialFlow = .OutputFlowPipe * ConversionNum / DensityStaticInPipe(Pipenum, 0)
                 Else
                     .InitialFlow = .OutputFlowPipe * ConversionNum
                 End If

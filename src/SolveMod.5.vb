@@ -72,7 +72,7 @@ Partial Module SolveMod
             Case objtypesEnum.objtypeValveSummary
                 GridRowText = MSValveSumOutput.DispText(Row)
                 If UseOutputFile = False And TimeStep < 0 Then
-                    ScenIndex = MSValveSumOutput.Item(Row)
+                    ScenIndex = MSValveSumOutput.ObjIndex(Row)
                     ' For valve summary rows the sign of Item tells the row apart: positive is the
                     ' forward loss row, negative the reverse loss row. The absolute value is the
                     ' junction index in both cases.
@@ -92,9 +92,9 @@ Partial Module SolveMod
                     SpclCondAndStatus = GetSpecCondAndStatus(objtypesEnum.objtypeValveSummary, Row, 61, TimeStep)
                     If SpclCondAndStatus = 1 Then
                         Str = WorkspacePref.ClosedJctSymbol.ToString.Trim
-                    ElseIf SpclCondAndStatus = 3 And (MSValveSumOutput.Item(Row) > 0) Then
+                    ElseIf SpclCondAndStatus = 3 And (MSValveSumOutput.ObjIndex(Row) > 0) Then
                         Str = WorkspacePref.ClosedJctSymbol.ToString.Trim
-                    ElseIf SpclCondAndStatus = 4 And (MSValveSumOutput.Item(Row) < 0) Then
+                    ElseIf SpclCondAndStatus = 4 And (MSValveSumOutput.ObjIndex(Row) < 0) Then
                         Str = WorkspacePref.ClosedJctSymbol.ToString.Trim
                     End If
                 End If
@@ -169,37 +169,37 @@ Partial Module SolveMod
             Case objtypesEnum.objtypePipe
                 TransObjType = TransObjTypeEnum.TransObjTypePipe
                 scenindex = MSPipeOutput.MSOutScenIndex(OutputRow)
-                ObjIndex = MSPipeOutput.Item(OutputRow)
+                ObjIndex = MSPipeOutput.ObjIndex(OutputRow)
             Case objtypesEnum.objtypeJct
                 TransObjType = TransObjTypeEnum.TransObjTypeJct
                 scenindex = MSJctOutput.MSOutScenIndex(OutputRow)
-                ObjIndex = MSJctOutput.Item(OutputRow)
+                ObjIndex = MSJctOutput.ObjIndex(OutputRow)
             Case objtypesEnum.objtypePumpSummary
                 TransObjType = TransObjTypeEnum.TransObjTypeJct
                 scenindex = MSPumpSumOutput.MSOutScenIndex(OutputRow)
-                ObjIndex = MSPumpSumOutput.Item(OutputRow)
+                ObjIndex = MSPumpSumOutput.ObjIndex(OutputRow)
             Case objtypesEnum.objtypeValveSummary
                 TransObjType = TransObjTypeEnum.TransObjTypeJct
                 scenindex = MSValveSumOutput.MSOutScenIndex(OutputRow)
                 ' Valve summary items carry a sign for forward or reverse, so the absolute value
                 ' is needed to address the junction in the file.
-                ObjIndex = System.Math.Abs(MSValveSumOutput.Item(OutputRow))
+                ObjIndex = System.Math.Abs(MSValveSumOutput.ObjIndex(OutputRow))
             Case objtypesEnum.objtypeHexSummary
                 TransObjType = TransObjTypeEnum.TransObjTypeJct
                 scenindex = MSHexSumOutput.MSOutScenIndex(OutputRow)
-                ObjIndex = MSHexSumOutput.Item(OutputRow)
+                ObjIndex = MSHexSumOutput.ObjIndex(OutputRow)
             Case objtypesEnum.objtypeTankSummary
                 TransObjType = TransObjTypeEnum.TransObjTypeJct
                 scenindex = MSTankSumOutput.MSOutScenIndex(OutputRow)
-                ObjIndex = MSTankSumOutput.Item(OutputRow)
+                ObjIndex = MSTankSumOutput.ObjIndex(OutputRow)
             Case objtypesEnum.objtypePipeOptOutput
                 TransObjType = TransObjTypeEnum.TransObjTypePipe
                 scenindex = MSOptPipeOutput.MSOutScenIndex(OutputRow)
-                ObjIndex = MSOptPipeOutput.Item(OutputRow)
+                ObjIndex = MSOptPipeOutput.ObjIndex(OutputRow)
             Case objtypesEnum.objtypeSlurryOutput
                 TransObjType = TransObjTypeEnum.TransObjTypePipe
                 scenindex = MSSlurryOutput.MSOutScenIndex(OutputRow)
-                ObjIndex = MSSlurryOutput.Item(OutputRow)
+                ObjIndex = MSSlurryOutput.ObjIndex(OutputRow)
         End Select
         ' Index 0 selects the main transient output file. Any other index selects the file loaded
         ' for that scenario's column in the multi-scenario output.
@@ -299,7 +299,7 @@ Partial Module SolveMod
                 CurrentScen = ScenarioMgr.CurrentNumber
                 With MSPipeOutput
                     For Row = 1 To .NumItems
-                        If .ScenIndex(Row) = CurrentScen Then PipeObj(.Item(Row)).OutputGridRow = Row
+                        If .ScenIndex(Row) = CurrentScen Then PipeObj(.ObjIndex(Row)).OutputGridRow = Row
                     Next
                 End With
             Case objtypesEnum.objtypeJct
@@ -307,7 +307,7 @@ Partial Module SolveMod
                 CurrentScen = ScenarioMgr.CurrentNumber
                 With MSJctOutput
                     For Row = 1 To .NumItems
-                        If .ScenIndex(Row) = CurrentScen Then JctObj(.Item(Row)).OutputGridRow = Row
+                        If .ScenIndex(Row) = CurrentScen Then JctObj(.ObjIndex(Row)).OutputGridRow = Row
                     Next
                 End With
             Case objtypesEnum.objtypePumpSummary

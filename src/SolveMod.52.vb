@@ -56,7 +56,7 @@ Partial Module SolveMod
 
 		If GeneralDebugFlag = gendebugEnum.gendebugModelRun Then WriteDebugLineToFile("Rechecking protection")
 		If GeneralDebugFlag = gendebugEnum.gendebugModelRun Then WriteDebugLineToFile("Check = " & ToSTR(CheckTokenOnlyAtStart))
-		CheckAppProtection(1, answ, True)
+		CheckAppProtection(1, answ, True, False)
 
 		If IsAChempakFluidUsed(ComponentData.SystemData) Then
 			If GeneralDebugFlag = gendebugEnum.gendebugModelRun Then WriteDebugLineToFile("Checking Chempak protection")
@@ -163,7 +163,7 @@ Partial Module SolveMod
 			End Select
 
 			StartDateAndTime = Now.ToString()
-			VersionRunForArchive = GetAppVersionString()
+			VersionRunForArchive = GetAppVersionString(3)
 
 			If CheckandUpdateSimulationEnd() Then
 				ShowMessage("The simulation will now end on Stop Time because the previous Event or Design Alert has been deleted. This is selected in the Analysis Setup window.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -237,7 +237,7 @@ Partial Module SolveMod
         'determine whether or not this is a dependent leg and the control flag has gone from valid to not (example: a dp controller turned itself off).
         UpdateDependentChokedFlows()
 
-        TransferLegFlowToPipe()
+        TransferLegFlowToPipe(0)
 
         'determine whether or not this is a dependent leg and the control flag has gone from valid to not (example: a dp controller turned itself off.
         UpdateDependentChokedFlows()

@@ -326,10 +326,10 @@ Partial Module SolveMod
             DispGeneralData(SaveToFileFallbackFolder, FromArchiveData)
         End If
         If (BatchMode = False) Or (SaveToFileFallbackFolder = True) Then
-            If NumberOfComponentTypes(objtypesEnum.objtypePump) > 0 Then DispGenPumpData(SetupOutput, TimeStep)
-            If (NumberOfComponentTypes(objtypesEnum.objtypeCV) + NumberOfComponentTypes(objtypesEnum.objtypePCV) + NumberOfComponentTypes(objtypesEnum.objtypeFCV) + NumberOfComponentTypes(objtypesEnum.objtypePRV) + NumberOfComponentTypes(objtypesEnum.objtypeControlValve)) > 0 Then DispGenVlvData(SetupOutput, TimeStep)
-            If NumberOfComponentTypes(objtypesEnum.objtypeHex) > 0 Then DispGenHexData(SetupOutput, TimeStep)
-            If NumberOfComponentTypes(objtypesEnum.objtypeTank) > 0 Then DispGenTankData(SetupOutput, TimeStep)
+            If NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0 Then DispGenPumpData(SetupOutput, TimeStep)
+            If (NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE)) > 0 Then DispGenVlvData(SetupOutput, TimeStep)
+            If NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH) > 0 Then DispGenHexData(SetupOutput, TimeStep)
+            If NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0 Then DispGenTankData(SetupOutput, TimeStep)
             If OutputData.BalanceDetail = -1 Then DispGenMassEnergyBalance(SetupOutput, TimeStep)
         End If
 
@@ -359,8 +359,8 @@ Partial Module SolveMod
 		DispPipeDesignAlerts(SetupOutput, TimeStep)
         If BatchMode And (SaveToFileFallbackFolder = False) Then
             If IsAutomatedSizingUsedAny() Then
-                DispJctConstraintOutput(objtypesEnum.objtypePump, JctIndexFromRow)
-                DispJctConstraintOutput(objtypesEnum.objtypePRV, JctIndexFromRow)
+                DispJctConstraintOutput(JunctionTypeEnum.PUMP, JctIndexFromRow)
+                DispJctConstraintOutput(JunctionTypeEnum.RELIEF_VALVE, JctIndexFromRow)
                 DispJctConstraintOutput(objtypesEnum.objtypeNone, JctIndexFromRow)
             End If
         Else
@@ -369,10 +369,10 @@ Partial Module SolveMod
             DispJctResults(SetupOutput, TimeStep, CallFromRun)
         End If
         DispJctDesignAlerts(SetupOutput, TimeStep)
-        If NumberOfComponentTypes(objtypesEnum.objtypePump) > 0 Then DispPumpDesignAlerts(SetupOutput, TimeStep)
-        If (NumberOfComponentTypes(objtypesEnum.objtypeCV) + NumberOfComponentTypes(objtypesEnum.objtypePCV) + NumberOfComponentTypes(objtypesEnum.objtypeFCV) + NumberOfComponentTypes(objtypesEnum.objtypePRV) + NumberOfComponentTypes(objtypesEnum.objtypeControlValve)) > 0 Then DispValveDesignAlerts(SetupOutput, TimeStep)
-        If NumberOfComponentTypes(objtypesEnum.objtypeHex) > 0 Then DispHexDesignAlerts(SetupOutput, TimeStep)
-        If NumberOfComponentTypes(objtypesEnum.objtypeTank) > 0 Then DispTankDesignAlerts(SetupOutput, TimeStep)
+        If NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0 Then DispPumpDesignAlerts(SetupOutput, TimeStep)
+        If (NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE)) > 0 Then DispValveDesignAlerts(SetupOutput, TimeStep)
+        If NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH) > 0 Then DispHexDesignAlerts(SetupOutput, TimeStep)
+        If NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0 Then DispTankDesignAlerts(SetupOutput, TimeStep)
         If (BatchMode = False) Or (SaveToFileFallbackFolder = True) Then
             DispGenGSCVariables(SetupOutput, TimeStep)
             DispGenGSCGoals(SetupOutput, TimeStep)

@@ -514,7 +514,7 @@ Partial Module SolveMod
                             For currPipe = 1 To 3
                                 pipeNums(currPipe) = JctObj(JctIndex).PipeNumber(currPipe)
                             Next
-                            Call DetermineTeeWyeAutoArrangement(JctIndex, pipeNums, NextJUnct, success, changed)
+                            Call DetermineTeeWyeAutoArrangement(JctIndex, pipeNums, NextJUnct, False, success, False)
                             If success Then
                                 For currPipe = 1 To 3
                                     If Not JctObj(JctIndex).PipeNumber(currPipe) = pipeNums(currPipe) Then

@@ -63,9 +63,9 @@ Partial Module SolveMod
 
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         ' The flow is requested in lbm/sec because
@@ -117,9 +117,9 @@ Partial Module SolveMod
 
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         GetJctOutputVars(FlowRatesADV, 29, "lbm/sec", J, True)
@@ -153,9 +153,9 @@ Partial Module SolveMod
 
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         ' A relief valve with ValveType 3 reads output variable 27
@@ -197,9 +197,9 @@ Partial Module SolveMod
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
 
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         GetJctOutputVars(FlowRatesADV, 29, "lbm/sec", J, True)
@@ -235,9 +235,9 @@ Partial Module SolveMod
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
 
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         GetJctOutputVars(FlowRatesADV, 29, "lbm/sec", J, True)
@@ -273,9 +273,9 @@ Partial Module SolveMod
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
 
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         GetJctOutputVars(FlowRatesADV, 29, "lbm/sec", J, True)
@@ -310,9 +310,9 @@ Partial Module SolveMod
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
 
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         GetJctOutputVars(FlowRatesADV, 29, "lbm/sec", J, True)
@@ -346,9 +346,9 @@ Partial Module SolveMod
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
 
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         ' A spray nozzle with exactly one pipe reads variable 29,
@@ -390,9 +390,9 @@ Partial Module SolveMod
                                     If DS > 0 Then 'this raw data is being used
                                         'Obtain Cv data range and find min and max flow rates
 
-                                        MinFlowRate = RawDataManager.Item(DS).GetMinXValue
-                                        MaxFlowRate = RawDataManager.Item(DS).GetMaxXValue
-                                        FlowRateUnits = RawDataManager.Item(DS).XUnits
+                                        MinFlowRate = RawDataManager.RawDataSet(DS).GetMinXValue
+                                        MaxFlowRate = RawDataManager.RawDataSet(DS).GetMaxXValue
+                                        FlowRateUnits = RawDataManager.RawDataSet(DS).XUnits
                                         Pipe = JctObj(J).PipeIndex(1)
                                         PipeArea = PipeObj(Pipe).Area
                                         GetJctOutputVars(FlowRatesADV, 29, "lbm/sec", J, True)

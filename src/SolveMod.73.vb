@@ -126,25 +126,25 @@ Partial Module SolveMod
                 NumDataObjs = MSPumpSumOutput.NumItems
                 ReDim RowIndexArray(NumDataObjs)
                 For RowNum = 1 To NumDataObjs
-                    RowIndexArray(RowNum) = MSPumpSumOutput.Item(RowNum)
+                    RowIndexArray(RowNum) = MSPumpSumOutput.ObjIndex(RowNum)
                 Next
             Case Output_Form.summarygridEnum.summarygridValve, Output_Form.summarygridEnum.summarygridValveTrans
                 NumDataObjs = MSValveSumOutput.NumItems
                 ReDim RowIndexArray(NumDataObjs)
                 For RowNum = 1 To NumDataObjs
-                    RowIndexArray(RowNum) = MSValveSumOutput.Item(RowNum)
+                    RowIndexArray(RowNum) = MSValveSumOutput.ObjIndex(RowNum)
                 Next
             Case Output_Form.summarygridEnum.summarygridHex, Output_Form.summarygridEnum.summarygridHexTrans
                 NumDataObjs = MSHexSumOutput.NumItems
                 ReDim RowIndexArray(NumDataObjs)
                 For RowNum = 1 To NumDataObjs
-                    RowIndexArray(RowNum) = MSHexSumOutput.Item(RowNum)
+                    RowIndexArray(RowNum) = MSHexSumOutput.ObjIndex(RowNum)
                 Next
             Case Output_Form.summarygridEnum.summarygridTank, Output_Form.summarygridEnum.summarygridTankTrans
                 NumDataObjs = MSTankSumOutput.NumItems
                 ReDim RowIndexArray(NumDataObjs)
                 For RowNum = 1 To NumDataObjs
-                    RowIndexArray(RowNum) = MSTankSumOutput.Item(RowNum)
+                    RowIndexArray(RowNum) = MSTankSumOutput.ObjIndex(RowNum)
                 Next
         End Select
 
@@ -157,7 +157,7 @@ Partial Module SolveMod
         NumDataObjs = MSSlurryOutput.NumItems
         ReDim RowIndexArray(NumDataObjs)
         For RowNum = 1 To NumDataObjs
-            RowIndexArray(RowNum) = MSSlurryOutput.Item(RowNum)
+            RowIndexArray(RowNum) = MSSlurryOutput.ObjIndex(RowNum)
         Next
 
     End Sub
@@ -235,7 +235,7 @@ Partial Module SolveMod
 
         ReDim ScenIndexArray(NumDataObjs)
         For VlvRow = 1 To NumDataObjs
-            ScenIndexArray(VlvRow) = MSValveSumOutput.Item(VlvRow)
+            ScenIndexArray(VlvRow) = MSValveSumOutput.ObjIndex(VlvRow)
         Next VlvRow
 
         NumDisplayColumns = NumDataObjs + 1

@@ -463,7 +463,7 @@ Partial Module SolveMod
                 If JctType = 0 Then
                     .Tag = FORMOutput.GridTagJct
                 Else
-                    .Tag = FORMOutput.GridTag(JctType)
+                    .Tag = FORMOutput.GridTagJctAll(JctType)
                 End If
                 ' Column 0 holds names, not values, so its column data is 0 rather than a unit
                 ' index.

@@ -51,10 +51,10 @@ Partial Module SolveMod
         ReDim VolFlowThruArray(MaxJctIndex)
         ' These arrays run from 1 to MaxJctIndex, so element JctIndex lines up with
         ' JctObj(JctIndex). Entry 0 is unused.
-        Call GetJctOutputVars(MassFlowArray, 27, , , , MassIndex, , 3, True)
-        Call GetJctOutputVars(VolFlowArray, 28, , , , MassIndex, , 3, True)
-        Call GetJctOutputVars(MassFlowThruArray, 29, , , , MassIndex, , 3, True)
-        Call GetJctOutputVars(VolFlowThruArray, 30, , , , MassIndex, , 3, True)
+        Call GetJctOutputVars(MassFlowArray, 27, "", 0, False, MassIndex, , 3, True)
+        Call GetJctOutputVars(VolFlowArray, 28, "", 0, False, MassIndex, , 3, True)
+        Call GetJctOutputVars(MassFlowThruArray, 29, "", 0, False, MassIndex, , 3, True)
+        Call GetJctOutputVars(VolFlowThruArray, 30, "", 0, False, MassIndex, , 3, True)
 
         'generally on jcts, the deacceleration flag can be false and thus
         'we use the default output.
@@ -99,12 +99,12 @@ Partial Module SolveMod
             ReDim ShaftPowerArray(NumComps)
             ReDim MotorPowerArray(NumComps)
 
-            Call GetPumpSumOutputVars(NumComps, Comp, MassFlowArray, pumpsumMassFlow, , , AnyNegativeCoeffExist, , MassIndex)
-            Call GetPumpSumOutputVars(NumComps, Comp, VolFlowArray, pumpsumVolumeFlow, , , AnyNegativeCoeffExist, , MassIndex)
-            Call GetPumpSumOutputVars(NumComps, Comp, OverallPowerArray, pumpsumOverallPower, , , AnyNegativeCoeffExist, , MassIndex)
-            Call GetPumpSumOutputVars(NumComps, Comp, IdealPowerArray, pumpsumIdealPower, , , AnyNegativeCoeffExist, , MassIndex)
-            Call GetPumpSumOutputVars(NumComps, Comp, ShaftPowerArray, pumpsumShaftPower, , , AnyNegativeCoeffExist, , MassIndex)
-            Call GetPumpSumOutputVars(NumComps, Comp, MotorPowerArray, pumpsumMotorPower, , , AnyNegativeCoeffExist, , MassIndex)
+            Call GetPumpSumOutputVars(NumComps, Comp, MassFlowArray, pumpsumMassFlow, "", 0, AnyNegativeCoeffExist, False, MassIndex)
+            Call GetPumpSumOutputVars(NumComps, Comp, VolFlowArray, pumpsumVolumeFlow, "", 0, AnyNegativeCoeffExist, False, MassIndex)
+            Call GetPumpSumOutputVars(NumComps, Comp, OverallPowerArray, pumpsumOverallPower, "", 0, AnyNegativeCoeffExist, False, MassIndex)
+            Call GetPumpSumOutputVars(NumComps, Comp, IdealPowerArray, pumpsumIdealPower, "", 0, AnyNegativeCoeffExist, False, MassIndex)
+            Call GetPumpSumOutputVars(NumComps, Comp, ShaftPowerArray, pumpsumShaftPower, "", 0, AnyNegativeCoeffExist, False, MassIndex)
+            Call GetPumpSumOutputVars(NumComps, Comp, MotorPowerArray, pumpsumMotorPower, "", 0, AnyNegativeCoeffExist, False, MassIndex)
 
             ' Index must advance in the same junction order used to build Comp, otherwise a pump
             ' would receive another pump's values.
@@ -162,8 +162,8 @@ Partial Module SolveMod
             ReDim MassFlowArray(NumComps)
             ReDim VolFlowArray(NumComps)
 
-            Call GetValveSumOutputVars(NumComps, Comp, MassFlowArray, 3, , , , MassIndex)
-            Call GetValveSumOutputVars(NumComps, Comp, VolFlowArray, 2, , , , MassIndex)
+            Call GetValveSumOutputVars(NumComps, Comp, MassFlowArray, 3, "", 0, False, MassIndex)
+            Call GetValveSumOutputVars(NumComps, Comp, VolFlowArray, 2, "", 0, False, MassIndex)
 
             Index = 0
             ' This loop must visit junctions in the same order and with the same per-type step
@@ -229,9 +229,9 @@ Partial Module SolveMod
             ReDim VolFlowArray(NumComps)
             ReDim ValueArray(NumComps)
 
-            Call GetHexSumOutputVars(NumComps, Comp, MassFlowArray, 2, , , , MassIndex)
-            Call GetHexSumOutputVars(NumComps, Comp, VolFlowArray, 1, , , , MassIndex)
-            Call GetHexSumOutputVars(NumComps, Comp, ValueArray, 7, , , , MassIndex)
+            Call GetHexSumOutputVars(NumComps, Comp, MassFlowArray, 2, "", 0, False, MassIndex)
+            Call GetHexSumOutputVars(NumComps, Comp, VolFlowArray, 1, "", 0, False, MassIndex)
+            Call GetHexSumOutputVars(NumComps, Comp, ValueArray, 7, "", 0, False, MassIndex)
 
             Index = 0
             For JctIndex = 1 To MaxJctIndex
@@ -312,7 +312,7 @@ Partial Module SolveMod
 		For Index = 1 To TotalComps
 			If MSValveSumOutput.ScenIndex(Index) = ComponentData.ScenarioMgr.CurrentNumber Then
 				NumComps = NumComps + 1
-				Comp(NumComps) = MSValveSumOutput.Item(Index)
+				Comp(NumComps) = MSValveSumOutput.ObjIndex(Index)
 				' Abs() is needed because second legs of three-way valves are negative.
 				CompJctRow(NumComps) = JctObj(System.Math.Abs(Comp(NumComps))).Number
 				CompText(NumComps) = MSValveSumOutput.DispText(Index)
@@ -397,7 +397,7 @@ Partial Module SolveMod
 
                     ReDim TextArray(TotalComps)
 
-                    GetValveSumTextOnlyVars(TotalComps, Comp, TextArray, ParameterTypes(GridCol), , CurrTimeHours)
+                    GetValveSumTextOnlyVars(TotalComps, Comp, TextArray, ParameterTypes(GridCol), 0, CurrTimeHours)
 
                     '### NOTE:  I only write to the base grid here.  The indexing is too tricky
                     'to do sound member output because, the member values for each sumparam
@@ -421,7 +421,7 @@ Partial Module SolveMod
 
                     ReDim ValueArray(TotalComps)
 
-                    GetValveSumOutputVars(TotalComps, Comp, ValueArray, ParameterTypes(GridCol), ParamDisplayUnits(GridCol), , True, CurrTimeHours)
+                    GetValveSumOutputVars(TotalComps, Comp, ValueArray, ParameterTypes(GridCol), ParamDisplayUnits(GridCol), 0, True, CurrTimeHours)
                     ' Min and max are taken across all components at this time step and passed to
                     ' FormattedNumber, so the whole step is formatted consistently.
                     Find_MaxMin_AbsoluteValues_In_Array(ValueArray, TotalComps, MinVal, MaxVal)

@@ -495,7 +495,7 @@ Partial Friend Class Spray
                     ' RawDataSet is a reference type, so the set held by RawDataManager is changed
                     ' in place. Its header names and curve type are replaced on every call, and
                     ' the caller gets that same object in the tuple.
-                    Dim CmpntDataSet As RawDataSet = ComponentData.RawDataManager.Item(ComponentData.RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
+                    Dim CmpntDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
                     ' Without a data set, the constants are still shown, as plain text with no
                     ' table.
                     If CmpntDataSet Is Nothing Then

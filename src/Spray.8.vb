@@ -606,7 +606,7 @@ Partial Friend Class Spray
                     DSIndex = ComponentData.RawDataManager.GetDataSetIndex(Parent.RawDataFileName)
                     ' An index of 0 or less is taken as no data set found.
                     If DSIndex > 0 Then
-                        If ComponentData.RawDataManager.Item(DSIndex).NumDataPoints > 1 Then AAtLeastOne = True
+                        If ComponentData.RawDataManager(DSIndex).NumDataPoints > 1 Then AAtLeastOne = True
                     End If
                 Else
 

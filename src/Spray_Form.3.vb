@@ -381,7 +381,7 @@ Private Sub LoadDataFromCustomObj(ByRef CustomIndex As Integer)
     With ComponentData.CustomJctObj(CustomIndex)
         ' SetUpCustomData must run before the custom object is read, and UnloadCustomData must run
         ' after, in this order.
-        .SetUpCustomData()
+        .SetUpCustomData(0)
         FormJctObj.SetInternalToCustomJct(ComponentData.CustomJctObj(CustomIndex))
         FormJctObj.CustomName = ComponentData.CustomJctObj(CustomIndex).CustomName
         TransferOptimizationData()

@@ -135,8 +135,8 @@ Partial Class Tank
                 ParameterType2 = "tank volume"
             End If
 
-            Dim PUnit1 As String = mvarTransientData(0).get_YUnits(1)
-            Dim PUnit2 As String = mvarTransientData(0).get_YUnits(2)
+            Dim PUnit1 As String = mvarTransientData(0).YUnits(1)
+            Dim PUnit2 As String = mvarTransientData(0).YUnits(2)
 
             Dim DualEventTransient As Boolean = AbsoluteTime = 2 Or AbsoluteTime = 3
 
@@ -149,7 +149,7 @@ Partial Class Tank
             Else
                 InitialTime = 0.0
             End If
-            Dim timeTrans1T0 As Single = mvarTransientData(0).get_XValue(1)
+            Dim timeTrans1T0 As Single = mvarTransientData(0).XValue(1)
             Dim ExtrapolationNote As String
             ' A first time point that differs from InitialTime is not an error by itself. It only
             ' adds a note that the checked value came from extrapolation.
@@ -165,24 +165,24 @@ Partial Class Tank
             ' T0 is the first stored point, T1 the value interpolated or extrapolated at
             ' InitialTime, and T2 the last point. Only T1 is compared with the steady values; T0
             ' and T2 feed the repeat checks.
-            Dim PValue1T0 As Single = mvarTransientData(0).get_YValue(1, 1) ' pressure or temperature (surface, heat examples).
+            Dim PValue1T0 As Single = mvarTransientData(0).YValue(1, 1) ' pressure or temperature (surface, heat examples).
             Dim PValue1T1 As Single = mvarTransientData(0).GetInterpolatedValue(InitialTime, 1, True, False, 0)
-            Dim PValue1T2 As Single = mvarTransientData(0).get_YValue(mvarTransientData(0).NumDataPoints, 1)
+            Dim PValue1T2 As Single = mvarTransientData(0).YValue(mvarTransientData(0).NumDataPoints, 1)
 
-            Dim PValue2T0 As Single = mvarTransientData(0).get_YValue(1, 2)
+            Dim PValue2T0 As Single = mvarTransientData(0).YValue(1, 2)
             Dim PValue2T1 As Single = mvarTransientData(0).GetInterpolatedValue( _
                          InitialTime, 2, True, False, 0)
-            Dim PValue2T2 As Single = mvarTransientData(0).get_YValue(mvarTransientData(0).NumDataPoints, 2)
+            Dim PValue2T2 As Single = mvarTransientData(0).YValue(mvarTransientData(0).NumDataPoints, 2)
 
 
             ' check for repeated data
-            Dim PRValue1T0 As Single = mvarTransientData(1).get_YValue(1, 1)
+            Dim PRValue1T0 As Single = mvarTransientData(1).YValue(1, 1)
             Dim PRValue1T1 As Single = mvarTransientData(1).GetInterpolatedValue(InitialTime, 1, True, False, 0)
-            Dim PRValue1T2 As Single = mvarTransientData(1).get_YValue(mvarTransientData(1).NumDataPoints, 1)
+            Dim PRValue1T2 As Single = mvarTransientData(1).YValue(mvarTransientData(1).NumDataPoints, 1)
 
-            Dim PRValue2T0 As Single = mvarTransientData(1).get_YValue(1, 2)
+            Dim PRValue2T0 As Single = mvarTransientData(1).YValue(1, 2)
             Dim PRValue2T1 As Single = mvarTransientData(1).GetInterpolatedValue(InitialTime, 2, True, False, 0)
-            Dim PRValue2T2 As Single = mvarTransientData(1).get_YValue(mvarTransientData(1).NumDataPoints, 2)
+            Dim PRValue2T2 As Single = mvarTransientData(1).YValue(mvarTransientData(1).NumDataPoints, 2)
 
             If PctDependent Then
                 ' Percent mode compares with 100 exactly, without the tolerance used for absolute
@@ -426,7 +426,7 @@ Partial Class Tank
                     ' Every row prints both dependent columns, whichever headers were written
                     ' above.
                     For j = 1 To mvarTransientData(i).NumDataPoints
-                        SB.Append(vbCrLf).Append(vbTab).Append(ToSTR(mvarTransientData(i).get_XValue(j))).Append(vbTab).Append(ToSTR(mvarTransientData(i).get_YValue(j, 1))).Append(vbTab).Append(ToSTR(mvarTransientData(i).get_YValue(j, 2)))
+                        SB.Append(vbCrLf).Append(vbTab).Append(ToSTR(mvarTransientData(i).XValue(j))).Append(vbTab).Append(ToSTR(mvarTransientData(i).YValue(j, 1))).Append(vbTab).Append(ToSTR(mvarTransientData(i).YValue(j, 2)))
                     Next j
                     If mvarRepeatTransient(i) = True Then
                         SB.Append(vbCrLf).Append(vbTab).Append("Repeat data at end")

@@ -440,7 +440,7 @@ Friend Class TeeWye
             ClearAllJctTypeMDParams()
             With mvarMDStore
                 For N = 1 To .NumElements
-                    SetJctTypeMDParam(.Items(N), True)
+                    SetJctTypeMDParam(.Element(N), True)
                 Next N
             End With
         End If

@@ -326,7 +326,7 @@ Partial Friend Class TeeWye_Form
 			'=========================================================================
 			'   Setup default data (from custom object)
 			'=========================================================================
-			.SetUpCustomData()
+			.SetUpCustomData(0)
 			FormJctObj.SetInternalToCustomJct(CustomJctObj(CustomIndex))
 			'=========================================================================
 			'   Now cache original custom data

@@ -1092,7 +1092,7 @@ Friend Class ThreeWayValve
         Call ClearAllJctTypeMDParams()
         With mvarMDStore
             For iParam = 1 To .NumElements
-                Call SetJctTypeMDParam(.Item(iParam), True)
+                Call SetJctTypeMDParam(.Element(iParam), True)
             Next iParam
         End With
     End Sub

@@ -393,10 +393,11 @@ End Class
 Friend NotInheritable Class Bties
     Private Sub New()
     End Sub
+    ''' <summary>Relief valve types as ReliefValve.JctConnectionsOK reads them: 1 and 3 take two pipes, 2 one.</summary>
     Public Enum reliefvalveTypeEnum
-        relief_Internal
-        relief_ExitValve
-        relief_InLineExitValve
+        relief_Internal = 1
+        relief_ExitValve = 2
+        relief_InLineExitValve = 3
     End Enum
 End Class
 

@@ -377,7 +377,7 @@ Partial Friend Class Valve
                         Dim tmpCollection = ComponentData.RawDataManager
                         ' The curve data set is looked up by the parent junction's raw data file
                         ' name. When no set comes back, only the constant text is returned.
-                        Dim data As RawDataSet = tmpCollection.Item(tmpCollection.GetDataSetIndex(ParentJct.RawDataFileName))
+                        Dim data As RawDataSet = tmpCollection(tmpCollection.GetDataSetIndex(ParentJct.RawDataFileName))
                         If data Is Nothing Then
                             res = Text
                         Else
@@ -394,7 +394,7 @@ Partial Friend Class Valve
                         End If
                     ElseIf CurveFitType = 2 Then
                         Dim tmpCollection = ComponentData.RawDataManager
-                        Dim data As RawDataSet = tmpCollection.Item(tmpCollection.GetDataSetIndex(ParentJct.RawDataFileName))
+                        Dim data As RawDataSet = tmpCollection(tmpCollection.GetDataSetIndex(ParentJct.RawDataFileName))
                         If data Is Nothing Then
                             res = "Undefined"
                         Else

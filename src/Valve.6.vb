@@ -626,11 +626,11 @@ Partial Friend Class Valve
         If EXE_Mode Then On Error Resume Next
 
         'multiplier
-        CustJct.ValveSource = ValveSource
-        CustJct.Darby3KLossType = Darby3KLossType
-        CustJct.EquivLengthLossType = EquivLengthLossType
-        CustJct.LossValueUser = LossValueUser
-        CustJct.EquivLengthUnits = EquivLengthUnits
+        CustJct.InternalJctObj.ValveSource = ValveSource
+        CustJct.InternalJctObj.Darby3KLossType = Darby3KLossType
+        CustJct.InternalJctObj.EquivLengthLossType = EquivLengthLossType
+        CustJct.InternalJctObj.LossValueUser = LossValueUser
+        CustJct.InternalJctObj.EquivLengthUnits = EquivLengthUnits
 
     End Sub
 End Class

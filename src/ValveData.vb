@@ -191,7 +191,7 @@ Partial Friend Class Valve
                     If CurveFitType = GlobalDeclarations.valveCurveFitPoints Then
                         DataPtr = ComponentData.RawDataManager.GetDataSetIndex(Parent.RawDataFileName)
                         If DataPtr > 0 Then
-                            If ComponentData.RawDataManager.Item(DataPtr).NumDataPoints > 1 Then CheckOK = True
+                            If ComponentData.RawDataManager(DataPtr).NumDataPoints > 1 Then CheckOK = True
                         End If
                     Else
                         For ii = 0 To NumCurveFitConsts - 1

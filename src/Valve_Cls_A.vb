@@ -237,7 +237,7 @@ Friend Partial Class Valve
                             ' when the source set's Y units are "Percent". Otherwise three
                             ' messages are logged, ModelMismatch is set and the existing set is
                             ' kept.
-                            If (LossType = .LossType) = False And .Item(0).YUnits(1) <> "Percent" Then
+                            If (LossType = .LossType) = False And .TransientData(0).YUnits(1) <> "Percent" Then
                                 ' Only loss types 0, 7, 1, 2 and 3 get a label; any other value
                                 ' leaves s as it already was.
                                 If LossType = 0 Then
@@ -268,13 +268,13 @@ Friend Partial Class Valve
                                 ' Transient set 0 is cleared before copying. PctDependentValues is
                                 ' shared by both sets, so copying either set overwrites it.
                                 ClearAllTransientData(0, False, 1)
-                                Me(0).CopyMeFrom(.Item(0))
+                                Me(0).CopyMeFrom(.TransientData(0))
                                 PctDependentValues = .PctDependentValues
                             End If
 
 
                         Case jctvalvelistItems.jctvalvelistSecondTransientData
-                            If (LossType = .LossType) = False And .Item(1).YUnits(1) <> "Percent" Then
+                            If (LossType = .LossType) = False And .TransientData(1).YUnits(1) <> "Percent" Then
                                 If LossType = 0 Then
                                     s = "Cv Constant"
                                 ElseIf LossType = 7 Then
@@ -303,7 +303,7 @@ Friend Partial Class Valve
                                 ' Transient set 1 is cleared before copying; PctDependentValues is
                                 ' again taken from the source.
                                 ClearAllTransientData(1, False, 1)
-                                Me(1).CopyMeFrom(.Item(1))
+                                Me(1).CopyMeFrom(.TransientData(1))
                                 PctDependentValues = .PctDependentValues
                             End If
 

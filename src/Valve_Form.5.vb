@@ -402,7 +402,7 @@ Partial Friend Class Valve_Form
         With ComponentData.CustomJctObj(CustomIndex)
             ' The custom data must be set up before it is copied into FormJctObj, and it is
             ' unloaded again once copying and parsing are done.
-            Call .SetUpCustomData()
+            Call .SetUpCustomData(0)
         End With
 
         FormJctObj.SetInternalToCustomJct(ComponentData.CustomJctObj(CustomIndex))

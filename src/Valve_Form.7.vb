@@ -195,7 +195,7 @@ ExitSub:
             End If
             If TempRawDataOverwrite = 1 Or TempRawDataOverwrite = 4 Then
                 With ScenarioMgr
-                    .Scenario(.CurrentNumber).UpdateScenarioJct(CurrentJctIndex, DummyBool)
+                    .Scenario(.CurrentNumber).UpdateScenarioJct(CurrentJctIndex, DummyBool, False)
                 End With
                 With JctObj(CurrentJctIndex)
                     ComponentData.RawDataManager.ChangeRawDataRefsOnDataSetChange(.Number, 1, PreviousRawDataFileName, .RawDataFileName)

@@ -1314,7 +1314,7 @@ Friend Class Venturi
             Call ClearAllJctTypeMDParams()
             With mvarMDStore
                 For i = 1 To .NumElements
-                    SetJctTypeMDParam(.Item(i), True)
+                    SetJctTypeMDParam(.Element(i), True)
                 Next i
             End With
         End If
@@ -1641,7 +1641,7 @@ Friend Class Venturi
                     Next j
 
                     Dim TempRawData As RawDataSet
-                    TempRawData = RawDataManager.Item(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
+                    TempRawData = RawDataManager(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
 
                     If TempRawData Is Nothing Then
                         Return NameString
@@ -1657,7 +1657,7 @@ Friend Class Venturi
                     Return Tuple.Create(NameString, TempRawData)
                 ElseIf CurveFitType = 2 Then
                     Dim TempRawData As RawDataSet
-                    TempRawData = RawDataManager.Item(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
+                    TempRawData = RawDataManager(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
 
                     If TempRawData Is Nothing Then
                         Return "Undefined"
@@ -2843,7 +2843,7 @@ Friend Class Venturi
                 If CurveFitType = 2 Then 'X-Ys type, need to test for existance
                     RawDataIndex = RawDataManager.GetDataSetIndex(Parent.RawDataFileName)
                     If RawDataIndex > 0 Then
-                        If RawDataManager.Item(RawDataIndex).NumDataPoints > 1 Then
+                        If RawDataManager(RawDataIndex).NumDataPoints > 1 Then
                             SetVar = True
                         End If
                     End If

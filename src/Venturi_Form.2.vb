@@ -27,6 +27,7 @@ Partial Class Venturi_Form
 
     End Sub
 
+    Private bfv As Boolean
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

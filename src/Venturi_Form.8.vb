@@ -24,14 +24,14 @@ Partial Class Venturi_Form
         ValidateJctNum(Me, TTP_InputInvalid)
         ValidateInput(TXT_RestrictedArea, New List(Of Func(Of String)) From {
                       Function() ValidateNumericInput(TXT_RestrictedArea),
-                      Function() ValidateParameterMagnitude(TXT_RestrictedArea, "CdA")},
+                      Function() ValidateParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)},
                       TTP_InputInvalid)
         ' A loss factor may be zero, but a discharge coefficient must be strictly positive; both
         ' the label and the bound follow the selected option.
         ValidateInput(TXT_Loss, New List(Of Func(Of String)) From {
                       Function() ValidateRequiredInput(TXT_Loss),
                       Function() ValidateNumericInput(TXT_Loss),
-                      Function() ValidateParameterMagnitude(TXT_Loss, If(OPT_Loss_KConstant.Checked, "Loss Factor", "Discharge Coefficient"), 0.0, If(OPT_Loss_KConstant.Checked, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, magnitudeValueTypeEnum.magnitudeGreaterThan))},
+                      Function() ValidateParameterMagnitude(TXT_Loss, If(OPT_Loss_KConstant.Checked, "Loss Factor", "Discharge Coefficient"), 0.0, If(OPT_Loss_KConstant.Checked, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, magnitudeValueTypeEnum.magnitudeGreaterThan), 0, magnitudeValueTypeEnum.magnitudeNoMinimum)},
                       TTP_InputInvalid)
 
         ValidateInput(TXT_InitialPressure, New List(Of Func(Of String)) From {
@@ -46,16 +46,16 @@ Partial Class Venturi_Form
         ValidateInput(TXT_FlowArea, New List(Of Func(Of String)) From {
                       Function() ValidateRequiredInput(TXT_FlowArea),
                       Function() ValidateNumericInput(TXT_FlowArea),
-                      Function() ValidateParameterMagnitude(TXT_FlowArea, "Flow Area")},
+                      Function() ValidateParameterMagnitude(TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)},
                       TTP_InputInvalid)
         ValidateInput(TXT_DesignFactorJct, New List(Of Func(Of String)) From {
                       Function() ValidateNumericInput(TXT_DesignFactorJct),
-                      Function() ValidateParameterMagnitude(TXT_DesignFactorJct, "Design Factor")},
+                      Function() ValidateParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)},
                       TTP_InputInvalid)
 
         ValidateInput(TXT_UserBaseArea, New List(Of Func(Of String)) From {
                       Function() ValidateNumericInput(TXT_UserBaseArea),
-                      Function() ValidateParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter")},
+                      Function() ValidateParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)},
                       TTP_InputInvalid)
         ValidateInput(TXT_Elevation,
                       New List(Of Func(Of String)) From {Function() ValidateRequiredInput(TXT_Elevation),

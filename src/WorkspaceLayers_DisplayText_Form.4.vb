@@ -513,8 +513,8 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
                      JctObj(i).JctType = JunctionTypeEnum.V_BURSTDISK Or
                     JctObj(i).JctType = JunctionTypeEnum.V_RUPTUREDISK Or
                     JctObj(i).JctType = JunctionTypeEnum.V_PRVPSV_RUPTUREDISK_COMBO Or
-                     JctObj(i).JctType = JunctionTypeEnum.V_CHECK_VALVE Or
-                     JctObj(i).JctType = JunctionTypeEnum.V_ISOLATION_VALVE Then ValveCount += 1
+                     JctObj(i).JctType = JunctionTypeEnum.CHECK_VALVE Or
+                     JctObj(i).JctType = JunctionTypeEnum.VALVE Then ValveCount += 1
                 Next i
 
                 NumObjType = ValveCount

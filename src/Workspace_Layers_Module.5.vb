@@ -172,7 +172,7 @@ Partial Module Workspace_Layers_Module
 
                 If LRow.LayerCategory = LayerCategoryEnum.ParameterText Then
                     ParameterTextLayersList.Add(LRow.LayerID)
-                ElseIf LRow.LayerCategory = LayerCategoryEnum.ColorMapping Then
+                ElseIf LRow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then
                     ColorMapLayersList.Add(LRow.LayerID)
                 ElseIf LRow.LayerCategory = LayerCategoryEnum.ScenarioComparison Then
                     ScenarioComparisonLayersList.Add(LRow.LayerID)

@@ -151,7 +151,7 @@ Partial Public Class Workspace_Layers_UC
                     ' Only generic layers and folders take an editable toggle. Other categories
                     ' return here, which also skips the unsaved-model flag at the end of this
                     ' handler.
-                    If newLayerRow.LayerCategory <> LayerCategoryEnum.GenericLayer And newLayerRow.LayerCategory <> LayerCategoryEnum.GenericLayerFolder Then
+                    If newLayerRow.LayerCategory <> LayerCategoryEnum.Standard And newLayerRow.LayerCategory <> LayerCategoryEnum.Folder Then
                         Return
                     End If
 
@@ -166,7 +166,7 @@ Partial Public Class Workspace_Layers_UC
 
                     ' A folder's editable state is pushed only to its direct children. Visibility,
                     ' by contrast, goes to all descendants.
-                    If newLayerRow.LayerCategory = LayerCategoryEnum.GenericLayerFolder Then
+                    If newLayerRow.LayerCategory = LayerCategoryEnum.Folder Then
                         For Each item As TreeListNode In e.Node.Nodes
                             Dim tempLayerRow As Workspace_Layers_DS.LayerRow = WorkspaceLayersDS.Layer.FindByLayerID(CInt(item.GetValue(cl_LayerID)))
                             item.SetValue(cl_LayerEditable, newLayerRow.LayerEditable)
@@ -202,7 +202,7 @@ Partial Public Class Workspace_Layers_UC
                     Dim MisMatchIndex As Integer = -1
                     If e.Value = True Then
 
-                        If ColorMapInfoByLayer.ContainsKey(newLayerRow.LayerID) AndAlso newLayerRow.LayerCategory = LayerCategoryEnum.ColorMappedLayer Then
+                        If ColorMapInfoByLayer.ContainsKey(newLayerRow.LayerID) AndAlso newLayerRow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then
                             Dim cmi As Graphics.ColorMapInfo = ColorMapInfoByLayer.Item(newLayerRow.LayerID)
                             If cmi.Group = ComponentData.OutputParamGroupEnum.paramGroupSlurry AndAlso Not GlobalDeclarations.SSLEnabled Then
                                 newLayerRow.LayerVisible = False
@@ -216,7 +216,7 @@ Partial Public Class Workspace_Layers_UC
                         End If
                         'If the color-mapped layer has a conflicting output set, don't let it be shown unless a new output set is selected 
 
-                        If Not (newLayerRow.LayerCategory <> LayerCategoryEnum.ColorMappedLayer AndAlso newLayerRow.LayerCategory <> LayerCategoryEnum.ScenarioComparison) OrElse newLayerRow.LayerCategory = LayerCategoryEnum.DesignAlert Then
+                        If Not (newLayerRow.LayerCategory <> LayerCategoryEnum.ColorResultsAnimations AndAlso newLayerRow.LayerCategory <> LayerCategoryEnum.ScenarioComparison) OrElse newLayerRow.LayerCategory = LayerCategoryEnum.DesignAlert Then
                             ' This is reached only for color-mapped, scenario-comparison and
                             ' design-alert layers.
                             AdvancedLayerVisibilityCheck(newLayerRow)
@@ -237,7 +237,7 @@ Partial Public Class Workspace_Layers_UC
 
 
 
-                    If newLayerRow.LayerCategory = LayerCategoryEnum.GenericLayerFolder Then
+                    If newLayerRow.LayerCategory = LayerCategoryEnum.Folder Then
                         ' Folder visibility is applied depth-first to every descendant, and each
                         ' row is accepted.
                         SetVisibleStateForAllLayersInFolderRecursive(e.Node.Nodes, newLayerRow.LayerVisible)
@@ -344,7 +344,7 @@ Partial Public Class Workspace_Layers_UC
             Next
 
             'Check if new layer is a folder
-            If currentLayerRow.LayerCategory = LayerCategoryEnum.GenericLayerFolder Then
+            If currentLayerRow.LayerCategory = LayerCategoryEnum.Folder Then
                 'Get the folder to crwate
                 Dim tSourceFolder As LayersFolder = GetFolderByID(CopySource.LayerID)
                 'Create the new folder
@@ -402,7 +402,7 @@ Partial Public Class Workspace_Layers_UC
     Friend Function CurrentColorMapLayerID() As Integer
 
         For Each currentLayerRow As Workspace_Layers_DS.LayerRow In WorkspaceLayersDS.Layer.Rows
-            If currentLayerRow.LayerCategory = LayerCategoryEnum.ColorMappedLayer AndAlso currentLayerRow.LayerVisible Then
+            If currentLayerRow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations AndAlso currentLayerRow.LayerVisible Then
                 Return currentLayerRow.LayerID
             End If
         Next

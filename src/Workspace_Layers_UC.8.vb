@@ -18,7 +18,7 @@ Partial Public Class Workspace_Layers_UC
         For Each inNode As TreeListNode In TreeList_Layer.GetNodeList()
             If inNode.Level > 0 Then
                 Dim inRow As Workspace_Layers_DS.LayerRow = inNode.Tag
-                If inRow.LayerCategory = Workspace_Layers_Module.LayerCategoryEnum.ColorMap Then
+                If inRow.LayerCategory = Workspace_Layers_Module.LayerCategoryEnum.ColorResultsAnimations Then
                     If inRow.LayerVisible Then
                         ShowOptions(inNode)
                         Exit For
@@ -269,7 +269,7 @@ Partial Public Class Workspace_Layers_UC
         'bypass check for "new project" item
         If inRow.LayerID < 0 Then Exit Sub
 
-        If TreeList_Layer.FocusedColumn Is cl_LayerVisible AndAlso inRow.LayerCategory = LayerCategoryEnum.ColorMap Then
+        If TreeList_Layer.FocusedColumn Is cl_LayerVisible AndAlso inRow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then
             ' Slurry color maps cannot be switched visible unless SSLEnabled is True.
             Dim infoObj As Graphics.ColorMapInfo = Workspace_Layers_Module.ColorMapInfoByLayer.Item(inRow.LayerID)
             If infoObj.Group = ComponentData.OutputParamGroupEnum.paramGroupSlurry Then

@@ -389,11 +389,11 @@ Partial Module Workspace_Mod
                     .ModelStatus = ModelStatusEnum.intStatusOK
                     HasControlValve = True
                 ElseIf .JctType = JunctionType.TankPump Then
-                    .JPump.PumpState = ComponentData.SolverValveVars.ValveClosed
+                    .JPump.PumpState = SolverValveVars.ValveClosed
                     .ModelStatus = ModelStatusEnum.intStatusOK
                     HasControlValve = True
                 ElseIf .JctType = JunctionType.Sprayer Then
-                    .JSpray.FlowState = ComponentData.SolverValveVars.ValveClosed
+                    .JSpray.FlowState = SolverValveVars.ValveClosed
                     .ModelStatus = ModelStatusEnum.intStatusOK
                     HasControlValve = True
                 End If
