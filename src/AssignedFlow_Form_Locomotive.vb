@@ -117,12 +117,12 @@ Partial Friend Class AssignedFlow_Form
                 .ClearAllTransientData(TransientIndex, False, 2)
                 Select Case TransientIndex
                     Case 0
-                        .TransientData(TransientIndex).TransferDataFromGrid(GRD_TransientData_FirstTransient, StartingDataRow:=1, StartingYGroup:=2, StartingXColumn:=1)
+                        .TransientData(TransientIndex).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1, 0)
                         ' CBool of a CheckState is True for both Checked and Indeterminate. Only
                         ' Unchecked gives False.
                         .RepeatTransient(TransientIndex) = CBool(CHK_RepeatTransient_FirstTransient.CheckState)
                     Case 1
-                        .TransientData(TransientIndex).TransferDataFromGrid(GRD_TransientData_SecondTransient, StartingDataRow:=1, StartingYGroup:=2, StartingXColumn:=1)
+                        .TransientData(TransientIndex).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1, 0)
                         .RepeatTransient(TransientIndex) = CBool(CHK_RepeatTransient_SecondTransient.CheckState)
                 End Select
             Next TransientIndex
@@ -264,7 +264,7 @@ Partial Friend Class AssignedFlow_Form
                 .XUnits = ParameterData.PreferredUnits(24)
                 .YUnits(1) = "None"
                 .YUnits(2) = "None"
-                .TransferDataFromGrid(GRD_TransientData_FirstTransient, StartingDataRow:=1, StartingYGroup:=2, StartingXColumn:=1)
+                .TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1, 0)
                 GotTransient = .YDataVaries(1) Or .YDataVaries(2)
             End With
         End If
@@ -297,7 +297,7 @@ Partial Friend Class AssignedFlow_Form
         End If
 
         frm = New CostApplicationMgr_Form
-        frm.SetupForm(objtypesEnum.objtypeJct)
+        frm.SetupForm(objtypesEnum.objtypeJct, 0)
 
         result = frm.ShowDialog(Me)
 
@@ -435,7 +435,7 @@ Partial Friend Class AssignedFlow_Form
                 FormJctObj.JFlowKnown.ClearAllTransientData(Index, False, 1)
                 With FormJctObj.JFlowKnown
                     .TransientData(Index).ResetNumYGroups(2)
-                    .TransientData(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, StartingDataRow:=1, StartingYGroup:=2, StartingXColumn:=1)
+                    .TransientData(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1, 0)
                 End With
                 With FormJctObj.JFlowKnown.TransientData(Index)
                     If .NumDataPoints > 0 Then
@@ -451,9 +451,9 @@ Partial Friend Class AssignedFlow_Form
                         Else
                             .YUnits(2) = GRD_TransientData_FirstTransient.TextMatrix(0, 3)
                             DisplayQuickGraphData(Me, FormJctObj.JFlowKnown.TransientData(Index),
-                                         XValueDescription:="", GraphTitle:="",
-                                         MainForm:="Junction J" & FormJctObj.Number.ToString & " Transient Data", NumGraphs:=2, Y2AxServalue:=FormJctObj.JFlowKnown.TransientData(Index).YUnits(2),
-                                         Y1AxUnitsText:=.YUnits(1).Replace(Environment.NewLine, " "), Y2AxUnitsText:=.YUnits(2).Replace(Environment.NewLine, " "))
+                                         XTitle:="", YTitle:="",
+                                         GraphTitle:="Junction J" & FormJctObj.Number.ToString & " Transient Data", OverlayColumn:=2, OverlayTitle:=FormJctObj.JFlowKnown.TransientData(Index).YUnits(2),
+                                         Legend1:=.YUnits(1).Replace(Environment.NewLine, " "), Legend2:=.YUnits(2).Replace(Environment.NewLine, " "))
                         End If
                     End If
 
@@ -462,7 +462,7 @@ Partial Friend Class AssignedFlow_Form
                 FormJctObj.JFlowKnown.ClearAllTransientData(Index, False, 1)
                 With FormJctObj.JFlowKnown
                     .TransientData(Index).ResetNumYGroups(2)
-                    .TransientData(Index).TransferDataFromGrid(GRD_TransientData_SecondTransient, StartingDataRow:=1, StartingYGroup:=2, StartingXColumn:=1)
+                    .TransientData(Index).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1, 0)
                 End With
                 With FormJctObj.JFlowKnown.TransientData(Index)
                     If .NumDataPoints > 0 Then
@@ -470,9 +470,9 @@ Partial Friend Class AssignedFlow_Form
                         .YUnits(1) = GRD_TransientData_SecondTransient.TextMatrix(0, 2)
                         .YUnits(2) = GRD_TransientData_SecondTransient.TextMatrix(0, 3)
                         DisplayQuickGraphData(Me, FormJctObj.JFlowKnown.TransientData(Index),
-                                            XValueDescription:="", GraphTitle:="",
-                                            MainForm:="Junction J" & FormJctObj.Number.ToString & " Transient Data", NumGraphs:=2, Y2AxServalue:=FormJctObj.JFlowKnown.TransientData(Index).YUnits(2),
-                                            Y1AxUnitsText:=.YUnits(1).Replace(Environment.NewLine, " "), Y2AxUnitsText:=.YUnits(2).Replace(Environment.NewLine, " "))
+                                            XTitle:="", YTitle:="",
+                                            GraphTitle:="Junction J" & FormJctObj.Number.ToString & " Transient Data", OverlayColumn:=2, OverlayTitle:=FormJctObj.JFlowKnown.TransientData(Index).YUnits(2),
+                                            Legend1:=.YUnits(1).Replace(Environment.NewLine, " "), Legend2:=.YUnits(2).Replace(Environment.NewLine, " "))
                     End If
 
                 End With
@@ -514,7 +514,7 @@ Partial Friend Class AssignedFlow_Form
         If EXE_Mode Then On Error Resume Next
         ' The controls are written to the junction first, so the undefined list reflects what is
         ' on screen.
-        Transfer_Flow_Data()
+        Transfer_Flow_Data(False)
 
         FormJctObj.ShowSpecWindowStatus(LST_Undefined)
 

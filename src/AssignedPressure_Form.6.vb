@@ -156,7 +156,7 @@ Partial Friend Class AssignedPressure_Form
             DatabaseName = FormJctObj.JPresKnown.BuildJctTypeData(True)
             ' This runs after every JPresKnown field above has been written, so the data built
             ' here reflects the values just entered in the window.
-            ScenarioName = FormJctObj.JPresKnown.BuildJctTypeScenarioData(3, 2, DatabaseName, 0, 2, OriginalCustomData)
+            ScenarioName = FormJctObj.JPresKnown.BuildJctTypeScenarioData(3, 2, DatabaseName, 0, 2, OriginalCustomData, 0, 0, 0)
 
             ' trim off kinetic and bdf data if present
             If FormUsage <> specwinUsageEnum.specwinUsageCustomJctEdit Then
@@ -167,7 +167,7 @@ Partial Friend Class AssignedPressure_Form
 
             ' only save the custom data if it is different than the original custom data 
             ' if there is any custom data present, then the custom database key should be populated
-            If Not AreAllFieldsNull(ScenarioName) Then
+            If Not AreAllFieldsNull(ScenarioName, 0) Then
                 FormJctObj.CustomName = "None"
             End If
 

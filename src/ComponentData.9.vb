@@ -64,7 +64,7 @@ Partial Module ComponentData
                         ' The object applies the change itself and returns its own error code,
                         ' which is passed back unchanged.
                         ErrFlag = .ChangeJctParams(PrameterID, ChangeCode, NewSingleParam, NewIntParam, NewStringParam)
-                        chkret = .IsJctDefined
+                        chkret = .IsJctDefined(False)
                     End With
                 End If
             Case objtypesEnum.objtypePipe

@@ -435,14 +435,14 @@ CheckSolverUnits:
                 'change the pipe tag
                 PipeTagRegister.ChangeTag(mvarNumber, newNum, ScenarioMgr.CurrentPathName, PipeIndex)
 
-                ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).ChangeScenarioJctPipe(objtypesEnum.objtypePipe, mvarNumber, newNum, mvarName)
+                ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).ChangeScenarioJctPipe(objtypesEnum.objtypePipe, mvarNumber, newNum, mvarName, 0)
 
                 'change any connections (jcts. etc. that go to this pipe)
                 'note: only allow connections from the current scenario and its parents or children
                 '      since changes in a child scenario should not effect objects in its parents
                 'for the current scenario and Lower (parent) branches
                 'Change the connection tags for ANC and ANCCompleted lists
-                ScenarioMgr.ChangeChildrenTags(2, ScenarioMgr.CurrentPathName, mvarNumber, newNum, mvarName)
+                ScenarioMgr.ChangeChildrenTags(2, ScenarioMgr.CurrentPathName, mvarNumber, newNum, mvarName, 0)
 
                 'change the pipe tag in the bookmark object
                 Bookmarks.ChangeBookmarkTag(mvarNumber, newNum, 2)
@@ -491,7 +491,7 @@ CheckSolverUnits:
             ChangeJctsOnNumChange(mvarNumber, newNum)
 
             'update any floating units for this object
-            LayerRenumberObject(mvarNumber, newNum)
+            LayerRenumberObject(mvarNumber, newNum, True)
 
             'change the object number
             mvarNumber = newNum

@@ -523,7 +523,7 @@ Partial Friend Class Venturi_Form
 
         ' The manager may have added or removed alert sets, so the list is refilled. Checks are
         ' then restored from the junction's stored alerts.
-        DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts)
+        DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1)
 
         ' An index of 0 or less means there is no junction whose alerts could be restored.
         If CurrentJctIndex > 0 Then

@@ -927,12 +927,10 @@ Namespace C1.Win.C1FlexGrid.Classic
         End Property
 
         ''' <summary>One item of the cursor cell's drop-down list.</summary>
-        Public ReadOnly Property ComboItem(index As Integer) As String
-            Get
-                If IsEditing AndAlso Editor Is ComboEditor Then Return CStr(ComboEditor.Items(index))
-                Return CurrentComboItems()(index)
-            End Get
-        End Property
+        Public Function ComboItem(index As Integer) As String
+            If IsEditing AndAlso Editor Is ComboEditor Then Return CStr(ComboEditor.Items(index))
+            Return CurrentComboItems()(index)
+        End Function
 
         Private Function CurrentComboItems() As String()
             Dim list = ComboListFor(CurRow, CurCol)
