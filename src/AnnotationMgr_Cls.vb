@@ -254,13 +254,13 @@ Friend Sub CreateVSDrawObj( ByRef ActiveFormIndex As Integer,  ByRef AnnotationN
                             ' A workspace-anchored annotation counts as visible whenever its text
                             ' or shape is shown. Pipe- and junction-anchored ones count only when
                             ' their anchor tag is in the current scenario.
-                            If .AnchorType = Annotation.AnnotationAnchorTypeEnum.Workspace Then
+                            If .AnchorType = CodeBase.Annotation.AnnotationAnchorTypeEnum.Workspace Then
                                 VisibleInCurrentScenario = True
-                            ElseIf .AnchorType = Annotation.AnnotationAnchorTypeEnum.Pipe Then
+                            ElseIf .AnchorType = CodeBase.Annotation.AnnotationAnchorTypeEnum.Pipe Then
                                 If ComponentData.JctTagRegister.IsTagInCurrentScenario(.AnchorObjectTag) Then
                                     VisibleInCurrentScenario = True
                                 End If
-                            ElseIf .AnchorType = Annotation.AnnotationAnchorTypeEnum.Junction Then
+                            ElseIf .AnchorType = CodeBase.Annotation.AnnotationAnchorTypeEnum.Junction Then
                                 If ComponentData.PipeTagRegister.IsTagInCurrentScenario(.AnchorObjectTag) Then
                                     VisibleInCurrentScenario = True
                                 End If
@@ -483,7 +483,7 @@ Friend Sub MoveAnnotation( ByRef AnnotationNumber As Integer,  ByRef DeltaX As S
     ' if it is anchored to a selected pipe or junction, the pipe/junction moves, not the annotation.
     Dim AnnotationCanMove As Boolean
     With  mvarAnnotate(AnnotationNumber)
-        If .AnchorType = Annotation.AnnotationAnchorTypeEnum.Pipe Then
+        If .AnchorType = CodeBase.Annotation.AnnotationAnchorTypeEnum.Pipe Then
             ' A tag of 0 means no anchor object, so the annotation moves freely.
             If .AnchorObjectTag > 0 Then
                 If JctObj(.AnchorObjectTag).Selected Then
@@ -496,7 +496,7 @@ Friend Sub MoveAnnotation( ByRef AnnotationNumber As Integer,  ByRef DeltaX As S
             Else
                 AnnotationCanMove = True
             End If
-        ElseIf .AnchorType = Annotation.AnnotationAnchorTypeEnum.Junction Then
+        ElseIf .AnchorType = CodeBase.Annotation.AnnotationAnchorTypeEnum.Junction Then
             If .AnchorObjectTag > 0 Then
                 If PipeObj(.AnchorObjectTag).Selected Then
                     AnnotationCanMove = False

@@ -68,7 +68,7 @@ Friend Class Annotation_Form
                 For EditAnnotationCtr = 1 To mvarEditAnnotList.NumElements
                     TempIndex = mvarEditAnnotList(EditAnnotationCtr)
                     If TempIndex > 0 Then
-                        ComponentData.AnnotationMgr.Item(TempIndex).CopyDataFromGrid(TempAnnotation, .GRD_SpecificPipeChanges)
+                        ComponentData.AnnotationMgr.Annotation(TempIndex).CopyDataFromGrid(TempAnnotation, .GRD_SpecificPipeChanges)
                     End If
                 Next EditAnnotationCtr
             End If
@@ -119,7 +119,7 @@ Friend Class Annotation_Form
                 OPT_ShowOnlyIn_These.Checked = True
                 Dim j As Integer
                 For j = 0 To LST_ShowInScenario.RENVEVIAList.Count - 1
-                    If TempAnnotObj.ShowInThisScenario(ParentFormType, LST_ShowInScenario.RENVEVIAList(j).Name) Then
+                    If TempAnnotObj.IsAnnotationInScenario(ParentFormType, LST_ShowInScenario.RENVEVIAList(j).Name) Then
                         LST_ShowInScenario.SetItemChecked(j, True)
                     End If
                 Next j
@@ -302,8 +302,8 @@ Friend Class Annotation_Form
 			' Entries are 1-based, and those of 0 or less are skipped in GlobalAnnotEdit.
 			mvarEditAnnotList.CopyArrayFrom(LocalList)
 		Else
-			CurrentGoAnnotation = ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation
-			AnnotationObj = ComponentData.AnnotationMgr.Item(ObjIndex)
+			CurrentGoAnnotation = ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation
+			AnnotationObj = ComponentData.AnnotationMgr.Annotation(ObjIndex)
 			Me.Text = "Edit Annotation"
 			mvarFormUsageType = formusageEnum.formUsageManagerEdit
 		End If
@@ -591,7 +591,7 @@ Friend Class Annotation_Form
                     'The object has been added by the createnew operation
                     ObjIndex = ComponentData.AnnotationMgr.NumAnnotations
                 Else
-                    AnAnnotation = ComponentData.AnnotationMgr.Item(ObjIndex)
+                    AnAnnotation = ComponentData.AnnotationMgr.Annotation(ObjIndex)
                 End If
                 TransferAnnotationData(AnAnnotation)
                 ' Read after the transfer and restored after Line.Align at the end of this block.
@@ -641,7 +641,7 @@ Friend Class Annotation_Form
                 ObjIndex = ComponentData.AnnotationMgr.GetAnnotationIndex(AnAnnotation.GoAnnotation)
                 CheckSmallAnnotations(ObjIndex)
 
-                With ComponentData.AnnotationMgr.Item(ObjIndex)
+                With ComponentData.AnnotationMgr.Annotation(ObjIndex)
                     ' Removing image annotation if any arrow image annotation doesn't have image
                     If .ImageIndex(ParentFormType) > 0 Then
 
@@ -663,34 +663,34 @@ Friend Class Annotation_Form
 
                 ComponentData.AnnotationMgr.CreateVSDrawObj(ParentFormType, ObjIndex)
 
-                Select Case ComponentData.AnnotationMgr.Item(ObjIndex).OwnerForm
+                Select Case ComponentData.AnnotationMgr.Annotation(ObjIndex).OwnerForm
                     Case 1
                         ' Objects already in the visual report diagram stay there. Otherwise both
                         ' are taken out of the preview and added to the workspace, line first.
-                        If FORMVisual.DiagramVR.Document.Contains(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation) Then
+                        If FORMVisual.DiagramVR.Document.Contains(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation) Then
                         Else
-                            If DiagramAn.Document.Contains(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation) Then
-                                DiagramAn.Document.Remove(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation)
+                            If DiagramAn.Document.Contains(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation) Then
+                                DiagramAn.Document.Remove(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation)
                             End If
-                            If DiagramAn.Document.Contains(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation.Line) Then
-                                DiagramAn.Document.Remove(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation.Line)
+                            If DiagramAn.Document.Contains(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line) Then
+                                DiagramAn.Document.Remove(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line)
                             End If
-                            FORMWorkspace.DiagramWS.Document.Add(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation.Line)
-                            FORMWorkspace.DiagramWS.Document.Add(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation)
+                            FORMWorkspace.DiagramWS.Document.Add(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line)
+                            FORMWorkspace.DiagramWS.Document.Add(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation)
                         End If
 
                     Case 2
                         ' Same as above, but the objects go into the visual report diagram.
-                        If FORMVisual.DiagramVR.Document.Contains(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation) Then
+                        If FORMVisual.DiagramVR.Document.Contains(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation) Then
                         Else
-                            If DiagramAn.Document.Contains(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation) Then
-                                DiagramAn.Document.Remove(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation)
+                            If DiagramAn.Document.Contains(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation) Then
+                                DiagramAn.Document.Remove(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation)
                             End If
-                            If DiagramAn.Document.Contains(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation.Line) Then
-                                DiagramAn.Document.Remove(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation.Line)
+                            If DiagramAn.Document.Contains(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line) Then
+                                DiagramAn.Document.Remove(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line)
                             End If
-                            FORMVisual.DiagramVR.Document.Add(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation.Line)
-                            FORMVisual.DiagramVR.Document.Add(ComponentData.AnnotationMgr.Item(ObjIndex).GoAnnotation)
+                            FORMVisual.DiagramVR.Document.Add(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line)
+                            FORMVisual.DiagramVR.Document.Add(ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation)
                         End If
 
                 End Select
@@ -770,7 +770,7 @@ Friend Class Annotation_Form
 		If ObjIndex = 0 Then
 			AnnotationObj = New Annotation(Annot)
 		Else
-			AnnotationObj = ComponentData.AnnotationMgr.Item(ObjIndex)
+			AnnotationObj = ComponentData.AnnotationMgr.Annotation(ObjIndex)
 		End If
 
 		LoadObjData(AnnotationObj)

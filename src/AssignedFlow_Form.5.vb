@@ -423,7 +423,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
-        ShowMessage(Err.Number & "  " & Err.Description, , MessageBoxIcon.Error)
+        ShowMessage(Err.Number & "  " & Err.Description, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
     Private Sub OPT_Flow_Volumetric_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OPT_Flow_Volumetric.CheckedChanged
@@ -439,7 +439,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
-        ShowMessage(Err.Number & "  " & Err.Description, , MessageBoxIcon.Error)
+        ShowMessage(Err.Number & "  " & Err.Description, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
     End Sub
 

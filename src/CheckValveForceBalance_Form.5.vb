@@ -88,7 +88,7 @@ Partial Public Class CheckValveForceBalance_Form
                 ' the closed last row.
                 If CSingle(TXT_FullyOpenAngle.Text) >= CSingle(TXT_FullyClosedAngle.Text) Then
                     S1 = LBL_FullyOpenAngle.Text.Replace(":", "") & " must be less than " & LBL_FullyClosedAngle.Text.Replace(":", "") & "."
-                    ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                    ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                     TXT_FullyOpenAngle.Select()
                     Return False
                 End If
@@ -106,7 +106,7 @@ Partial Public Class CheckValveForceBalance_Form
                 If Not IsNumeric(GRD_CvVsTheta.TextMatrix(r, c)) Then
                     If Not GRD_CvVsTheta.TextMatrix(r, c) = "" Then
                         S1 = "All loss table values must be numeric."
-                        ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                        ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                         Return False
                     End If
                 End If
@@ -150,11 +150,11 @@ Partial Public Class CheckValveForceBalance_Form
 
                             If CDbl(.TextMatrix(1, 1)) < 0 Then
                                 S1 = "The first Θ entered in the " & S2 & " table must greater than or equal to zero."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                 Return False
                             ElseIf CSingle(.TextMatrix(1, 1)) > 90 Then
                                 S1 = "The first Θ entered in the " & S2 & " table must greaterless than or equal to 90 degrees."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                 Return False
                             End If
 
@@ -164,7 +164,7 @@ Partial Public Class CheckValveForceBalance_Form
                                 ' box is empty.
                                 If Not (NearRealNumbers(CSingle(TXT_FullyOpenAngle.Text), CSingle(.TextMatrix(1, 1)), 0.99999)) Then
                                     S1 = "The first Θ entered in the " & S2 & " table must match the specified Θ When Fully Open value."
-                                    ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                    ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                     TXT_FullyOpenAngle.Select()
                                     Return False
                                 End If
@@ -174,18 +174,18 @@ Partial Public Class CheckValveForceBalance_Form
                             ' degree range as the first.
                             If CDbl(.TextMatrix(ColInx, 1)) < 0 Then
                                 S1 = "The last Θ entered in the " & S2 & " table must greater than or equal to zero."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                 Return False
                             ElseIf CSingle(.TextMatrix(ColInx, 1)) > 90 Then
                                 S1 = "The last Θ entered in the " & S2 & " table must less than or equal to 90 degrees."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                 Return False
                             End If
 
                             If TXT_FullyClosedAngle.Text.Length > 0 Then
                                 If Not (NearRealNumbers(CSingle(TXT_FullyClosedAngle.Text), CSingle(.TextMatrix(ColInx, 1)), 0.99999)) Then
                                     S1 = "The last Θ entered in the " & S2 & " table must match the specified Θ When Fully Closed value."
-                                    ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                    ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                     TXT_FullyClosedAngle.Select()
                                     Return False
                                 End If
@@ -195,7 +195,7 @@ Partial Public Class CheckValveForceBalance_Form
                             ' closed valve.
                             If CSingle(.TextMatrix(ColInx, 2)) > 0 Then
                                 S1 = "The last Loss Value in the " & S2 & " table must be zero (valve is closed)."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                 Return False
                             End If
 
@@ -208,11 +208,11 @@ Partial Public Class CheckValveForceBalance_Form
 
                             If CSingle(.TextMatrix(1, 1)) > 0 Then
                                 S1 = "The first Length Value in the " & S2 & " table must be zero (valve is open)."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                 Return False
                             ElseIf CSingle(.TextMatrix(ColInx, 2)) > 0 Then
                                 S1 = "The last Loss Value in the " & S2 & " table must be zero (valve is closed)."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                                 Return False
                             End If
                     End Select
@@ -223,7 +223,7 @@ Partial Public Class CheckValveForceBalance_Form
 
                             If CBool(1) Then
                                 S1 = "The " & S2 & " table must start with a Fully Open value and end with a Fully Closed value."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                             End If
                             Return False
 
@@ -231,7 +231,7 @@ Partial Public Class CheckValveForceBalance_Form
 
                             If OPT_TranslatingNozzlePlug.Checked Then
                                 S1 = "The " & S2 & " table must start with a Fully Open value and end with a Fully Closed value."
-                                ShowMessage(S1, , MessageBoxIcon.Exclamation, Me)
+                                ShowMessage(S1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                             End If
                             Return False
                     End Select

@@ -387,6 +387,14 @@ Partial Module CommonControls
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' The control is a required input only while Condition holds; otherwise it passes.
+    ''' </summary>
+    Friend Function ValidateConditionalControl(ByRef Control As Windows.Forms.Control, Condition As Boolean) As String
+        If Not Condition Then Return Nothing
+        Return ValidateRequiredInput(Control)
+    End Function
+
     Friend Function CheckGridParameterMagnitude(Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ColumnToCheck As Integer, ParamName As String, Desciption As String, MinValue As Single, MinValueType As magnitudeValueTypeEnum, MaxValue As Single, MaxValueType As magnitudeValueTypeEnum, ByRef Failed As Boolean, Optional UnitRow As Integer = 0) As Boolean
         Dim message2 As String = Nothing
         Dim passed As Boolean = True

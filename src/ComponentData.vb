@@ -88,7 +88,7 @@ Partial Module ComponentData
         If FromAssistantImport And Not scenariopath = "" Then
             LayerText = "[Imported '" & scenariopath & "' Visual Report Parameters]"
         End If
-        Dim NewLayer As Workspace_Layers_DS.LayerRow = LayerInsert(LayerText, LayerCategoryEnum.Standard, False)
+        Dim NewLayer As Workspace_Layers_DS.LayerRow = LayerInsert(LayerText, LayerCategoryEnum.Standard, False, False)
 
         NewLayer.LayerSort = 0
         NewLayer.LayerVisible = MakeLayerVisible

@@ -102,7 +102,7 @@ Partial Class ExcelExportManager_Form
                 End If
 
                 LangString = LanguageObj.GetLangString(LangGroupEnum.langgroupTANK_INFO, "Tank Summary")
-                If ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeTank) > 0 Then
+                If ComponentData.NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0 Then
                     SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeTankSummary, LangString)
                 Else
                     SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeTankSummary, LangString & "*")
@@ -172,7 +172,7 @@ Partial Class ExcelExportManager_Form
                         LangString = LanguageObj.GetLangString(LangGroupEnum.langgroupTANK_INFO, "Reservoir Transient")
                     End If
 
-                    If ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeTank) > 0 Then
+                    If ComponentData.NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0 Then
                         SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeTankTransient, LangString)
                     Else
                         SourceTypeDisplayDictionary.Add(ComponentData.objtypesEnum.objtypeTankTransient, LangString & "*")

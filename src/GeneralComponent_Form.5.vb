@@ -244,7 +244,7 @@ Partial Friend Class GeneralComponent_Form
             Try
                 ' CInt throws when the label text is not a whole number, for example when empty.
                 ' The tooltip is then skipped silently.
-                globalToolTipShow(objtypePipe, CInt(LBL_ConnectedPipe_Downstream.Text), LBL_ConnectedPipe_Downstream, popupSelectData, False)
+                globalToolTipShow(objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Downstream.Text), LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData, False)
             Catch ex As Exception
 
             End Try
@@ -260,7 +260,7 @@ Partial Friend Class GeneralComponent_Form
     Private Sub LBL_UpstreamPipe_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles LBL_UpstreamPipe.MouseDown
         If e.Button = MouseButtons.Right Then
             Try
-                globalToolTipShow(objtypePipe, CInt(LBL_ConnectedPipe_Upstream.Text), LBL_ConnectedPipe_Upstream, popupSelectData, False)
+                globalToolTipShow(objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Upstream.Text), LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData, False)
             Catch ex As Exception
 
             End Try
@@ -276,7 +276,7 @@ Partial Friend Class GeneralComponent_Form
     Private Sub LBL_ConnectedPipe_Downstream_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles LBL_ConnectedPipe_Downstream.MouseDown
         If e.Button = MouseButtons.Right Then
             Try
-                globalToolTipShow(objtypePipe, CInt(LBL_ConnectedPipe_Downstream.Text), LBL_ConnectedPipe_Downstream, popupSelectData, False)
+                globalToolTipShow(objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Downstream.Text), LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData, False)
             Catch ex As Exception
 
             End Try
@@ -292,7 +292,7 @@ Partial Friend Class GeneralComponent_Form
     Private Sub LBL_ConnectedPipe_Upstream_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles LBL_ConnectedPipe_Upstream.MouseDown
         If e.Button = MouseButtons.Right Then
             Try
-                globalToolTipShow(objtypePipe, CInt(LBL_ConnectedPipe_Upstream.Text), LBL_ConnectedPipe_Upstream, popupSelectData, False)
+                globalToolTipShow(objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Upstream.Text), LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData, False)
             Catch ex As Exception
 
             End Try

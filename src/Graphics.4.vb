@@ -279,18 +279,18 @@ Partial Module Graphics
                 LineLabelOffset *= ScaleRatio
                 ' Horizontal and vertical are tested first so the slope division never has a zero
                 ' denominator. Identical end points count as horizontal.
-                If .get_Ywksp(1) = .PointEnd.Y Then
+                If .Ywksp(1) = .PointEnd.Y Then
                     'horixzontal
                     AngleRad = 0
                     SinTheta = 0
-                ElseIf .get_Xwksp(1) = .PointEnd.X Then
+                ElseIf .Xwksp(1) = .PointEnd.X Then
                     'vertical
                     AngleRad = PI / 2
                     SinTheta = PI / 4
                 Else
                     ' Taking the absolute slope keeps the angle between 0 and PI/2 whatever the
                     ' pipe direction.
-                    AngleRad = Math.Atan(Math.Abs((.get_Ywksp(1) - .PointEnd.Y) / (.get_Xwksp(1) - .PointEnd.X)))
+                    AngleRad = Math.Atan(Math.Abs((.Ywksp(1) - .PointEnd.Y) / (.Xwksp(1) - .PointEnd.X)))
                 End If
                 OffsetDiff = LabelYOffset - LabelXOffset
 
@@ -302,7 +302,7 @@ Partial Module Graphics
                     LabelX = .AbsoluteLabelX
                     LabelY = .AbsoluteLabelY
                 Else
-                    If (.get_Xwksp(1) < .PointEnd.X) And (.get_Ywksp(1) < .PointEnd.Y) Then
+                    If (.Xwksp(1) < .PointEnd.X) And (.Ywksp(1) < .PointEnd.Y) Then
                         'Upstream of JCT in Workspace is on left, label placement - to left of the JCT
                         'offset by one half label height and length
                         PipeEndX = .AbsoluteLabelX * ScaleRatio
@@ -316,7 +316,7 @@ Partial Module Graphics
                             LabelX = PipeEndX - (1 - 1.41 * Math.Sin(AngleRad)) * LineLabelOffset / 2
                             LabelY = LabelY - 1.41 * Math.Sin(AngleRad) * OffsetDiff
                         End If
-                    ElseIf (.get_Xwksp(1) > .PointEnd.X) And (.get_Ywksp(1) > .PointEnd.Y) Then
+                    ElseIf (.Xwksp(1) > .PointEnd.X) And (.Ywksp(1) > .PointEnd.Y) Then
                         'Upstream of JCT is on right, label placement - to right of JCT
                         'offset by one half label height and length
                         PipeEndX = .AbsoluteLabelX * ScaleRatio
@@ -328,7 +328,7 @@ Partial Module Graphics
                             LabelX = PipeEndX - (1 - 1.41 * Math.Sin(AngleRad)) * LineLabelOffset / 2
                             LabelY = LabelY - 1.41 * Math.Sin(AngleRad) * OffsetDiff
                         End If
-                    ElseIf (.get_Xwksp(1) < .PointEnd.X) And (.get_Ywksp(1) > .PointEnd.Y) Then
+                    ElseIf (.Xwksp(1) < .PointEnd.X) And (.Ywksp(1) > .PointEnd.Y) Then
 
                         If AngleRad > PI / 12 Then
                             'vertical or near vertical, so increase Margin for OffsetDiff over vertical
@@ -337,7 +337,7 @@ Partial Module Graphics
                             LabelX = PipeEndX - (1 - 1.41 * Math.Sin(AngleRad)) * LineLabelOffset / 2
                             LabelY = LabelY - 1.41 * Math.Sin(AngleRad) * OffsetDiff
                         End If
-                    ElseIf (.get_Xwksp(1) < .PointEnd.X) And (.get_Ywksp(1) < .PointEnd.Y) Then
+                    ElseIf (.Xwksp(1) < .PointEnd.X) And (.Ywksp(1) < .PointEnd.Y) Then
                         'JCT is above upstream of JCT, label placement - to left of JCT
                         'offset by one half label height and length
                         If AngleRad > PI / 12 Then
@@ -347,7 +347,7 @@ Partial Module Graphics
                             LabelX = PipeEndX - (1 - 1.41 * Math.Sin(AngleRad)) * LineLabelOffset / 2
                             LabelY = LabelY - 1.41 * Math.Sin(AngleRad) * OffsetDiff
                         End If
-                    ElseIf (.get_Ywksp(1) = .PointEnd.Y) Then
+                    ElseIf (.Ywksp(1) = .PointEnd.Y) Then
                         'horizontal JCT line
                         PipeEndX = .AbsoluteLabelX * ScaleRatio
                         LabelX = PipeEndX - LineLabelOffset / 2

@@ -586,7 +586,7 @@ ErrorMessage:
         With SourceForm
             ' Diameters can only be inserted while the cursor is in column 1.
             If .cGRD_LossMultiplier.Col <> 1 Then
-                ShowMessage("The cursor must be in the diameter column in order to insert a diameter.",, MessageBoxIcon.Exclamation)
+                ShowMessage("The cursor must be in the diameter column in order to insert a diameter.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
         End With
@@ -594,7 +594,7 @@ ErrorMessage:
         'CHECK THAT THERE IS AT LEAST ONE (ANY) PIPE MATERIAL
         If NumberOfPipeMaterials = 0 Then
             'No pipe materials are loaded. Can't show anything
-            ShowMessage("There are no materials in the pipe material library from which to choose. Cannot select a nominal diameter.",, MessageBoxIcon.Exclamation)
+            ShowMessage("There are no materials in the pipe material library from which to choose. Cannot select a nominal diameter.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' Stopping here also covers the PipeMaterialList(1) fallback below, which needs at
             ' least one material.
             Exit Sub
@@ -813,7 +813,7 @@ ErrorMessage:
                 Return K_Bend_90_Smooth(d, R_D) * (localBaseAreaRatio ^ 2)
             ElseIf ElbowType = 2 Then
                 'Mitre bend (3 or more cuts)
-                Return K_Bend_90_Mitre(d, d)
+                Return K_Bend_90_Mitre(d)
 
             ElseIf ElbowType = cStandardBend Then
                 'Standard elbow

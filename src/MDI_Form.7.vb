@@ -158,7 +158,7 @@ Partial Friend Class MDI_Form
         End Set
     End Property
 
-    Friend Property CheckList_Status(ByVal Index As Integer) As Boolean
+    Default Friend Property CheckList_Status(ByVal Index As Integer) As Boolean
         Get
             CheckList_Status = mvarCheckList(Index)
         End Get

@@ -263,8 +263,8 @@ Partial Module Optimization_Mod
 											' The resistance is varied only when it is positive
 											' and ResistanceGeometry is 0. Otherwise no starting
 											' value is written for this slot.
-											If .HTResistance(3)(GlobalDeclarations.diaChangeEnum.diaSolver) > 0 And .ResistanceGeometry = 0 Then 'can't vary it if it is zero
-												DesignVariableValue(NumDesignVariables) = .HTResistance(3)(GlobalDeclarations.diaChangeEnum.diaSolver)
+											If .HTResistance(3).ThicknessFeet(GlobalDeclarations.diaChangeEnum.diaSolver) > 0 And .ResistanceGeometry = 0 Then 'can't vary it if it is zero
+												DesignVariableValue(NumDesignVariables) = .HTResistance(3).ThicknessFeet(GlobalDeclarations.diaChangeEnum.diaSolver)
 											End If
 										End If
 									Case Else

@@ -218,31 +218,31 @@ Partial Module Optimization_Mod
                                 Select Case NearInteger(GSCData.DOTCtrlData(24).ParamVal, True)
                                     Case 0
                                         'Simple deviation
-                                        If Abs(.GoalValueSolver()) > 1.0# Then
+                                        If Abs(.GoalValueSolver) > 1.0# Then
                                             ' A goal of 200 reached as 210 adds (10/200)^2 =
                                             ' 0.0025. A goal of 0.5 reached as 0.7 adds 0.2^2 =
                                             ' 0.04.
-                                            objective = objective + Pow(((.GetCurrentSolverValue(False) - .GoalValueSolver()) / .GoalValueSolver()), 2)
+                                            objective = objective + Pow(((.GetCurrentSolverValue(False) - .GoalValueSolver) / .GoalValueSolver), 2)
                                         Else
-                                            objective = objective + Pow((.GetCurrentSolverValue(False) - .GoalValueSolver()), 2)
+                                            objective = objective + Pow((.GetCurrentSolverValue(False) - .GoalValueSolver), 2)
                                         End If
 
                                     Case 1
                                         'Simple deviation
-                                        objective = objective + Pow((.GetCurrentSolverValue(False) - .GoalValueSolver()), 2)
+                                        objective = objective + Pow((.GetCurrentSolverValue(False) - .GoalValueSolver), 2)
 
                                     Case 2
                                         'Simple deviation
-                                        If Abs(.GoalValueSolver()) > 1.0# Then
+                                        If Abs(.GoalValueSolver) > 1.0# Then
                                             ' The same 200/210 deviation with a weighting of 3
                                             ' adds (3*10/200)^2 = 0.0225.
-                                            objective = objective + Pow(((.GetCurrentSolverValue(False) - .GoalValueSolver()) * .GoalWeighting / .GoalValueSolver()), 2)
+                                            objective = objective + Pow(((.GetCurrentSolverValue(False) - .GoalValueSolver) * .GoalWeighting / .GoalValueSolver), 2)
                                         Else
-                                            objective = objective + Pow(((.GetCurrentSolverValue(False) - .GoalValueSolver()) * .GoalWeighting), 2)
+                                            objective = objective + Pow(((.GetCurrentSolverValue(False) - .GoalValueSolver) * .GoalWeighting), 2)
                                         End If
 
                                     Case 3
-                                        objective = objective + Pow(((.GetCurrentSolverValue(False) - .GoalValueSolver()) * .GoalWeighting), 2)
+                                        objective = objective + Pow(((.GetCurrentSolverValue(False) - .GoalValueSolver) * .GoalWeighting), 2)
                                 End Select
                             End If
                         End With
@@ -389,7 +389,7 @@ Partial Module Optimization_Mod
                                             ' this variable has no effect. The value is multiplied
                                             ' by Convert_From_Feet for the layer's thickness
                                             ' units.
-                                            If PipeObj(PIndex).HTResistance(LayerType.insulation_)(diaChangeEnum.diaSolver) > 0.0# Then
+                                            If PipeObj(PIndex).HTResistance(LayerType.insulation_).ThicknessFeet(diaChangeEnum.diaSolver) > 0.0# Then
                                                 'Only if modeled
                                                 PipeObj(PIndex).HTResistance(LayerType.insulation_).SolverThickness = ScaledDVValue * Convert_From_Feet(PipeObj(PIndex).HTResistance(LayerType.insulation_).SolverThicknessUnits)
                                             End If

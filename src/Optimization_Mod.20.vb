@@ -337,7 +337,7 @@ Partial Module Optimization_Mod
                 ' cancelled.
                 If Not BatchMode Then
                     InfoForm.ShowDialog()
-                    If .Cancelled() Then
+                    If .Cancelled Then
                         Return Optimizer.SolverStatusEnum.Normal
                     End If
                 Else
@@ -420,7 +420,7 @@ Partial Module Optimization_Mod
 
                 Case 4
                     If Not (GetGradient) Then
-                        If UseOldVRDMethods() Then
+                        If UseOldVRDMethods Then
                             ALLDOTC(IGOTO, OptimizationData.Method, IPRINT, NumDesignVariables, NumConstraints, DesignVariableValue(1), DesignVariableLowerBound(1), DesignVariableUpperBound(1), objective, OptimizationData.MinMax, ConstraintValue(1), RPRM(1), IPRM(1), WK(1), NRWK, IWK(1), NRIWK, DISCRT(1), IDISCR(1))
 
                         Else
@@ -474,7 +474,7 @@ Partial Module Optimization_Mod
                     End If
 
                     If GetGradient Then
-                        If UseOldVRDMethods() Then
+                        If UseOldVRDMethods Then
                             DOT003_OLD(IGOTO1, objective, NumDesignVariables, DesignVariableValue(1), DesignVariableLowerBound(1), DesignVariableUpperBound(1), IPRM(20), IWK(1), ConstraintValue(1), GSAV(1), RPRM(9), RPRM(10), WK(1), WK(NumDesignVariables + 1), XSAV, NXFD, OBJS, DX1, IPRM(1), RPRM(1))
 
                         Else

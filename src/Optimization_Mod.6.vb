@@ -52,11 +52,11 @@ Partial Module Optimization_Mod
 
             .HelpTopic = HelpSource.HelpEnum.Common_Size_Group
 
-            For Each p In OrigMaterialAndSize
+            For Each m In OrigMaterialAndSize
 
-                .LST_Info.RENVEVIAListAdd(PipeObj(p.Key).NumberAndName + ":")
-                .LST_Info.RENVEVIAListAdd("    Old Material - " + p.Value.Item1 + ", " + p.Value.Item2 + ", " + p.Value.Item3 + ".")
-                .LST_Info.RENVEVIAListAdd("    New Material - " + PipeObj(p.Key).Material + ", " + PipeObj(p.Key).Size + ", " + PipeObj(p.Key).MaterialType + ".")
+                .LST_Info.RENVEVIAListAdd(PipeObj(m.Key).NumberAndName + ":")
+                .LST_Info.RENVEVIAListAdd("    Old Material - " + m.Value.Item1 + ", " + m.Value.Item2 + ", " + m.Value.Item3 + ".")
+                .LST_Info.RENVEVIAListAdd("    New Material - " + PipeObj(m.Key).Material + ", " + PipeObj(m.Key).Size + ", " + PipeObj(m.Key).MaterialType + ".")
                 .LST_Info.RENVEVIAListAdd("")
 
             Next

@@ -56,7 +56,7 @@ Partial Friend Class Pipe_Cls
 					For i As Integer = 3 To 5
 						With mvarHTResistance(i)
 							If .InternalResistanceFlag = CheckBoxEnum.Checked And .Applied <> TriStateEnum.False Then
-								Dim1Feet = Dim1Feet - 2 * .Thickness(diaChangeEnum.diaSolver)
+								Dim1Feet = Dim1Feet - 2 * .ThicknessFeet(diaChangeEnum.diaSolver)
 							End If
 						End With
 					Next

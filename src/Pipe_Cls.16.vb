@@ -73,7 +73,7 @@ Partial Friend Class Pipe_Cls
         ''when type not de or IntType is double, the dimension properties are
         ''the public structure.  if de and intType is single, the dimension properties
         ''Go with the dbl Option structure if not DE
-        SolverSize = Size() 'Note special variable used.
+        SolverSize = Size 'Note special variable used.
         SolverMaterialType = MaterialType
 
         ' Solver dimensions are Single copies of the Double input dimensions. They must be set

@@ -59,7 +59,7 @@ Partial Class Pipe_Cls
 
     End Sub
 
-    Friend Function WallConductivity(ByRef Index As Integer, ByRef Temperature) As Single
+    Friend Function WallConductivity(ByRef Index As Integer, ByRef Temperature As Object) As Single
 
         Dim Temp As Single
 
@@ -360,12 +360,12 @@ Partial Class Pipe_Cls
         If Index3 > 0 Then
             Dim LengthUnitsLcl As String
             LengthUnitsLcl = mvarIDUnits
-            Geometry = ComponentData.PipeMaterialList(Index1).Geometry()
+            Geometry = ComponentData.PipeMaterialList(Index1).Geometry
 
             With ComponentData.PipeMaterialList(Index1).PipeSize(Index2).PipeType(Index3)
                 ' The table ID is converted into the pipe's current ID units, so the user's units
                 ' are kept. Example: a table ID of 6 in with feet as the pipe units gives 0.5.
-                mvarID = .ID * Convert_To_Feet(.IDUnits()) * Convert_From_Feet(LengthUnitsLcl)
+                mvarID = .ID * Convert_To_Feet(.IDUnits) * Convert_From_Feet(LengthUnitsLcl)
                 mvarIDUnits = LengthUnitsLcl
 
                 If Geometry = 4 Then

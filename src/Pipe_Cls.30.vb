@@ -451,7 +451,7 @@ Partial Friend Class Pipe_Cls
                                     Or HeatTransferModel = HT.Convection_HeatTrace _
                                     Or HeatTransferModel = HT.BuriedPipe) Then
                             'heat transfer problem
-                            If HTResistance(3)(diaChangeEnum.diaSolver) > 0 Then
+                            If HTResistance(3).ThicknessFeet(diaChangeEnum.diaSolver) > 0 Then
                                 HTResistance(3).SolverThickness = ValueToSet
                             End If
                         End If

@@ -45,7 +45,7 @@ Partial Friend Class Pipe_Cls
 							With HTResistance(HTResistanceOrder(i))
 								If .Applied Then
 									InitialInsulationThickness = NextInsulationThickness
-									NextInsulationThickness = NextInsulationThickness + HTResistance(HTResistanceOrder(i))(diaChangeEnum.diaSolver)
+									NextInsulationThickness = NextInsulationThickness + HTResistance(HTResistanceOrder(i)).ThicknessFeet(diaChangeEnum.diaSolver)
 								End If
 							End With
 						Next i
@@ -56,7 +56,7 @@ Partial Friend Class Pipe_Cls
 							With HTResistance(HTResistanceOrder(i))
 								If .Applied Then
 									InitialInsulationThickness = NextInsulationThickness
-									NextInsulationThickness = NextInsulationThickness + HTResistance(HTResistanceOrder(i))(diaChangeEnum.diaSolver)
+									NextInsulationThickness = NextInsulationThickness + HTResistance(HTResistanceOrder(i)).ThicknessFeet(diaChangeEnum.diaSolver)
 								End If
 							End With
 						Next i
@@ -840,7 +840,7 @@ Partial Friend Class Pipe_Cls
 		For LayerIndex = 3 To 5
 			With mvarHTResistance(LayerIndex)
 				If (.InternalResistanceFlag = -1 And .Applied) Then
-					InternalInsulationTotalThicknessFt = InternalInsulationTotalThicknessFt + mvarHTResistance(LayerIndex)(diaChangeEnum.diaSolver)
+					InternalInsulationTotalThicknessFt = InternalInsulationTotalThicknessFt + mvarHTResistance(LayerIndex).ThicknessFeet(diaChangeEnum.diaSolver)
 				End If
 			End With
 		Next LayerIndex

@@ -559,23 +559,23 @@ Partial Friend Class Pipe_Form
                             .ComboList = IntConvSourceText(1) & ComboListSeparator & IntConvSourceText(0)
                         Case 3
                             If PipeKExists Then
-                                .ComboList = Me(1) & ComboListSeparator & Me(0)
+                                .ComboList = KSourceText(1) & ComboListSeparator & KSourceText(0)
                             Else
-                                .ComboList = Me(0)
+                                .ComboList = KSourceText(0)
                             End If
                         Case 4, 5, 6
-                            ' Rows 4 to 6 list Me(2), Me(1), Me(0) in that order, dropping each
-                            ' entry whose data is missing. Me(0) is always present and always
+                            ' Rows 4 to 6 list KSourceText(2), KSourceText(1), KSourceText(0) in that order, dropping each
+                            ' entry whose data is missing. KSourceText(0) is always present and always
                             ' last. Example: insulation data without custom insulations gives
-                            ' Me(1) and Me(0).
+                            ' KSourceText(1) and KSourceText(0).
                             If InsulKExists And CustomInsulKExists Then
-                                .ComboList = Me(2) & ComboListSeparator & Me(1) & ComboListSeparator & Me(0)
+                                .ComboList = KSourceText(2) & ComboListSeparator & KSourceText(1) & ComboListSeparator & KSourceText(0)
                             ElseIf InsulKExists Then
-                                .ComboList = Me(1) & ComboListSeparator & Me(0)
+                                .ComboList = KSourceText(1) & ComboListSeparator & KSourceText(0)
                             ElseIf CustomInsulKExists Then
-                                .ComboList = Me(2) & ComboListSeparator & Me(0)
+                                .ComboList = KSourceText(2) & ComboListSeparator & KSourceText(0)
                             Else
-                                .ComboList = Me(0)
+                                .ComboList = KSourceText(0)
                             End If
                         Case 7
 

@@ -42,7 +42,7 @@ Partial Friend Class Pipe_Form
             For r As Integer = 4 To 6
                 If CellEditable(r, 3) = False Then
                     SetGridCellColor(GRD_HeatTransfer, Color.LightGray, r, 3)
-                ElseIf get_KSourceIndex(.TextMatrix(r, 2)) <> 0 Then
+                ElseIf KSourceIndex(.TextMatrix(r, 2)) <> 0 Then
                     SetGridCellColor(GRD_HeatTransfer, SystemColors.Window, r, 3)
                 ElseIf HighlightOn And .Cell(CellPropertySettings.flexcpChecked, r, 1) = CellCheckedSettings.flexChecked Then
                     SetGridCellColor(GRD_HeatTransfer, GetHighlightColor, r, 3)
@@ -277,10 +277,10 @@ Partial Friend Class Pipe_Form
                     .HTResistance(ThisInsulationIndex).InternalResistanceFlag = False
                 End If
 
-                .HTResistance(ThisInsulationIndex).ConductivitySourceType = CommonNumbers.CInteger(CommonStrings.ToSTR(get_KSourceIndex(CMB_InsulationDataSource.Text)), False)
+                .HTResistance(ThisInsulationIndex).ConductivitySourceType = CommonNumbers.CInteger(CommonStrings.ToSTR(KSourceIndex(CMB_InsulationDataSource.Text)), False)
                 ' For any source index other than 1 or 2, Conductivity is not set here and keeps
                 ' its previous value.
-                Select Case get_KSourceIndex(CMB_InsulationDataSource.Text)
+                Select Case KSourceIndex(CMB_InsulationDataSource.Text)
                     Case 1, 2
                         .HTResistance(ThisInsulationIndex).Conductivity = -1 'Placeholder...program will determine value in FMS
                 End Select

@@ -288,8 +288,8 @@ Partial Friend Class Pipe_Form
                 TXT_InsulationThickness, "Insulation Thickness", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)
         }), TTP_InputInvalid)
 
-        ' With Option Strict Off, the selected value is converted to FrictionMode implicitly.
-        Dim selectedFrictionMode As FrictionMode = CMB_FrictionType.RENVEVIAListSelectedValue()
+        ' With Option Strict Off, the selected value is converted to roughnesscorrEnum implicitly.
+        Dim selectedFrictionMode As roughnesscorrEnum = CMB_FrictionType.RENVEVIAListSelectedValue()
 
         ValidateInput(TXT_Friction, New List(Of Func(Of String))({
             Function()
@@ -303,7 +303,7 @@ Partial Friend Class Pipe_Form
             End Function,
             Function() ValidateNumericInput(TXT_Friction),
             Function() _
-                CommonControls.ValidateConditionalControl(TXT_Friction, selectedFrictionMode = FrictionMode.FrictionFactor)
+                CommonControls.ValidateConditionalControl(TXT_Friction, selectedFrictionMode = roughnesscorrEnum.rough_Exp)
         }), TTP_InputInvalid)
 
         ' Only a numeric check is listed here, with no range check.

@@ -549,7 +549,7 @@ Partial Friend Class Pump
             Case eModelDataIDs.PctSpeedProduced
             Case eModelDataIDs.QResetDelay
             Case eModelDataIDs.IntegralCheckValve
-                If IntegralCheckValve() Then
+                If IntegralCheckValve Then
                     Dim tempStr As String = "Yes"
                     Return tempStr
                 Else

@@ -678,7 +678,7 @@ Partial Friend Class ReliefValve
             Case 1 'box 2 - crack pressure defined
                 If UnitsExist(BackPressureUnits) Then
                     BackPressureSolver = _
-                        ConvertPressure(BackPressure, BackPressureUnits)
+                        ConvertPressure(BackPressure, BackPressureUnits, "psia")
                 End If
                 ' With remote sensing, the crack pressure comes from the high remote setpoint
                 ' instead of CrackPressure.

@@ -360,7 +360,7 @@ Partial Module SOLVMOD2
             SetJunctionFlowData()
 
             'Loop through the pump junctions and set the head data in the junction pressure SolverLegObject.pslope
-            For i = 1 To ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypePump)
+            For i = 1 To ComponentData.NumberOfComponentTypes(JunctionTypeEnum.PUMP)
                 j = JctPump(i).JctIndex
                 With JctObj(j).JPump
                     If .PumpType = PumpTypeEnum.PumpTypeCurve And UnitsExist(.PressureUnits) And UnitsExist(.FlowUnits) Then

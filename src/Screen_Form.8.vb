@@ -60,7 +60,7 @@ Partial Friend Class Screen_Form
 
         Exit Sub
 Leave_Error:
-        ShowMessage(Err.Description, , , Me)
+        ShowMessage(Err.Description, MessageBoxButtons.OK, MessageBoxIcon.None, Me)
     End Sub
     ''' <summary>
     ''' A negative entry is offered back as its magnitude, so -2.5 becomes 2.5. Any other rejected

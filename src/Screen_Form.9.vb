@@ -93,7 +93,7 @@ Partial Friend Class Screen_Form
 		Try
 			' CType throws on non-numeric label text, and the empty Catch then means no tooltip
 			' appears.
-			globalToolTipShow(objtypesEnum.objtypePipe, CType(LBL_ConnectedPipe_Downstream.Text, Integer), LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData)
+			globalToolTipShow(objtypesEnum.objtypePipe, CType(LBL_ConnectedPipe_Downstream.Text, Integer), LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData, False)
 
 		Catch ex As Exception
 
@@ -109,7 +109,7 @@ Partial Friend Class Screen_Form
 		If e.Button <> MouseButtons.Right Then Return
 
 		Try
-			globalToolTipShow(objtypesEnum.objtypePipe, CType(LBL_ConnectedPipe_Upstream.Text, Integer), LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData)
+			globalToolTipShow(objtypesEnum.objtypePipe, CType(LBL_ConnectedPipe_Upstream.Text, Integer), LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData, False)
 
 		Catch ex As Exception
 
@@ -125,7 +125,7 @@ Partial Friend Class Screen_Form
 		If e.Button <> MouseButtons.Right Then Return
 
 		Try
-			globalToolTipShow(objtypesEnum.objtypePipe, LBL_ConnectedPipe_Downstream.Text, LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData)
+			globalToolTipShow(objtypesEnum.objtypePipe, LBL_ConnectedPipe_Downstream.Text, LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData, False)
 
 		Catch ex As Exception
 
@@ -141,7 +141,7 @@ Partial Friend Class Screen_Form
 		If e.Button <> MouseButtons.Right Then Return
 
 		Try
-			globalToolTipShow(objtypesEnum.objtypePipe, LBL_ConnectedPipe_Upstream.Text, LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData)
+			globalToolTipShow(objtypesEnum.objtypePipe, LBL_ConnectedPipe_Upstream.Text, LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData, False)
 
 		Catch ex As Exception
 

@@ -245,7 +245,7 @@ Friend Class SelectedObjects
     Friend Sub AddSelectedAnnotation(ByVal iAnnot As Integer)
 
         If Not SelectedAnnotationIndices.Contains(iAnnot) Then SelectedAnnotationIndices.Add(iAnnot)
-        If Not FORMWorkspace.DiagramWS.Selection.Contains(AnnotationMgr.Annotations(iAnnot).GoAnnotation) Then FORMWorkspace.DiagramWS.Selection.Add(AnnotationMgr.Annotations(iAnnot).GoAnnotation)
+        If Not FORMWorkspace.DiagramWS.Selection.Contains(AnnotationMgr.Annotation(iAnnot).GoAnnotation) Then FORMWorkspace.DiagramWS.Selection.Add(AnnotationMgr.Annotation(iAnnot).GoAnnotation)
 
         ObjectMovements.AddAnnotationMovementRecord(iAnnot)
 
@@ -381,7 +381,7 @@ Friend Class SelectedObjects
             ' Annotations are tested by Visible, whereas pipes and junctions are tested by
             ' VisibleInLayer.
             For i = 0 To SelectedAnnotationIndices.Count - 1
-                If AnnotationMgr.Annotations(SelectedAnnotationIndices(i)).GoAnnotation.Visible = False Then
+                If AnnotationMgr.Annotation(SelectedAnnotationIndices(i)).GoAnnotation.Visible = False Then
                     Return True
                 End If
             Next
@@ -413,7 +413,7 @@ Friend Class SelectedObjects
             End If
 
             For i = 0 To SelectedAnnotationIndices.Count - 1
-                If AnnotationMgr.Annotations(SelectedAnnotationIndices(i)).GoAnnotation.Visible = True Then
+                If AnnotationMgr.Annotation(SelectedAnnotationIndices(i)).GoAnnotation.Visible = True Then
                     Return True
                 End If
             Next
@@ -755,8 +755,8 @@ Friend Class SelectedObjects
         End Sub
         Friend Sub AddAnnotationMovementRecord(ByVal iAnnot As Integer)
 
-            If Not AnnotationMovements.ContainsKey(iAnnot) Then AnnotationMovements.Add(iAnnot, Tuple.Create(AnnotationMgr.Annotations(iAnnot).GoAnnotation.Location, New PointF, AnnotationMgr.Annotations(iAnnot).GoAnnotation.Size, New SizeF,
-                                                                                                              Tuple.Create(New PointF(AnnotationMgr.Annotations(iAnnot).LineX1, AnnotationMgr.Annotations(iAnnot).LineY1), New PointF), Tuple.Create(New PointF(AnnotationMgr.Annotations(iAnnot).LineX2, AnnotationMgr.Annotations(iAnnot).LineY2), New PointF)))
+            If Not AnnotationMovements.ContainsKey(iAnnot) Then AnnotationMovements.Add(iAnnot, Tuple.Create(AnnotationMgr.Annotation(iAnnot).GoAnnotation.Location, New PointF, AnnotationMgr.Annotation(iAnnot).GoAnnotation.Size, New SizeF,
+                                                                                                              Tuple.Create(New PointF(AnnotationMgr.Annotation(iAnnot).LineX1, AnnotationMgr.Annotation(iAnnot).LineY1), New PointF), Tuple.Create(New PointF(AnnotationMgr.Annotation(iAnnot).LineX2, AnnotationMgr.Annotation(iAnnot).LineY2), New PointF)))
 
         End Sub
         Friend Sub RemoveAnnotationMovementRecord(ByVal iAnnot As Integer)
@@ -777,9 +777,9 @@ Friend Class SelectedObjects
 
             Dim iAnnot As Integer
             For Each iAnnot In SelectedAnnotationIndices
-                AnnotationMovements(iAnnot) = Tuple.Create(AnnotationMovements(iAnnot).Item1, AnnotationMgr.Annotations(iAnnot).GoAnnotation.Location, AnnotationMovements(iAnnot).Item3, AnnotationMgr.Annotations(iAnnot).GoAnnotation.Size,
-                                                           Tuple.Create(AnnotationMovements(iAnnot).Item5.Item1, New PointF(AnnotationMgr.Annotations(iAnnot).LineX1, AnnotationMgr.Annotations(iAnnot).LineY1)),
-                                                           Tuple.Create(AnnotationMovements(iAnnot).Item6.Item1, New PointF(AnnotationMgr.Annotations(iAnnot).LineX2, AnnotationMgr.Annotations(iAnnot).LineY2)))
+                AnnotationMovements(iAnnot) = Tuple.Create(AnnotationMovements(iAnnot).Item1, AnnotationMgr.Annotation(iAnnot).GoAnnotation.Location, AnnotationMovements(iAnnot).Item3, AnnotationMgr.Annotation(iAnnot).GoAnnotation.Size,
+                                                           Tuple.Create(AnnotationMovements(iAnnot).Item5.Item1, New PointF(AnnotationMgr.Annotation(iAnnot).LineX1, AnnotationMgr.Annotation(iAnnot).LineY1)),
+                                                           Tuple.Create(AnnotationMovements(iAnnot).Item6.Item1, New PointF(AnnotationMgr.Annotation(iAnnot).LineX2, AnnotationMgr.Annotation(iAnnot).LineY2)))
             Next
 
         End Sub
@@ -808,17 +808,17 @@ Friend Class SelectedObjects
         ''' </summary>
         Friend Sub AnnotationBeginMove(ByVal iAnnot As Integer)
 
-            If AnnotationMovements.ContainsKey(iAnnot) Then AnnotationMovements(iAnnot) = Tuple.Create(AnnotationMgr.Annotations(iAnnot).GoAnnotation.Location, New PointF, AnnotationMgr.Annotations(iAnnot).GoAnnotation.Size, New SizeF,
-                                                                                                       Tuple.Create(New PointF(AnnotationMgr.Annotations(iAnnot).LineX1, AnnotationMgr.Annotations(iAnnot).LineY1), New PointF), Tuple.Create(New PointF(AnnotationMgr.Annotations(iAnnot).LineX2, AnnotationMgr.Annotations(iAnnot).LineY2), New PointF))
+            If AnnotationMovements.ContainsKey(iAnnot) Then AnnotationMovements(iAnnot) = Tuple.Create(AnnotationMgr.Annotation(iAnnot).GoAnnotation.Location, New PointF, AnnotationMgr.Annotation(iAnnot).GoAnnotation.Size, New SizeF,
+                                                                                                       Tuple.Create(New PointF(AnnotationMgr.Annotation(iAnnot).LineX1, AnnotationMgr.Annotation(iAnnot).LineY1), New PointF), Tuple.Create(New PointF(AnnotationMgr.Annotation(iAnnot).LineX2, AnnotationMgr.Annotation(iAnnot).LineY2), New PointF))
 
         End Sub
         Friend Sub AnnotationBeginResize(ByVal iAnnot As Integer)
 
             ' Any earlier record for this ID is dropped, so the baseline is always the state at
             ' the start of this resize.
-            If AnnotationResize.ContainsKey(AnnotationMgr.Annotations(iAnnot).ID) Then AnnotationResize.Remove(AnnotationMgr.Annotations(iAnnot).ID)
-            AnnotationResize.Add(AnnotationMgr.Annotations(iAnnot).ID, Tuple.Create(AnnotationMgr.Annotations(iAnnot).GoAnnotation.Location, New PointF, AnnotationMgr.Annotations(iAnnot).GoAnnotation.Size, New SizeF,
-                                                                                    Tuple.Create(New PointF(AnnotationMgr.Annotations(iAnnot).LineX1, AnnotationMgr.Annotations(iAnnot).LineY1), New PointF), Tuple.Create(New PointF(AnnotationMgr.Annotations(iAnnot).LineX2, AnnotationMgr.Annotations(iAnnot).LineY2), New PointF)))
+            If AnnotationResize.ContainsKey(AnnotationMgr.Annotation(iAnnot).ID) Then AnnotationResize.Remove(AnnotationMgr.Annotation(iAnnot).ID)
+            AnnotationResize.Add(AnnotationMgr.Annotation(iAnnot).ID, Tuple.Create(AnnotationMgr.Annotation(iAnnot).GoAnnotation.Location, New PointF, AnnotationMgr.Annotation(iAnnot).GoAnnotation.Size, New SizeF,
+                                                                                    Tuple.Create(New PointF(AnnotationMgr.Annotation(iAnnot).LineX1, AnnotationMgr.Annotation(iAnnot).LineY1), New PointF), Tuple.Create(New PointF(AnnotationMgr.Annotation(iAnnot).LineX2, AnnotationMgr.Annotation(iAnnot).LineY2), New PointF)))
 
         End Sub
         Friend Sub AnnotationEndResize()
@@ -831,14 +831,14 @@ Friend Class SelectedObjects
             For Each AnnotID In AnnotationResize.Keys
                 Dim iAnnot As Integer
                 For i = 1 To AnnotationMgr.NumAnnotations
-                    If AnnotationMgr.Annotations(i).ID = AnnotID Then
+                    If AnnotationMgr.Annotation(i).ID = AnnotID Then
                         iAnnot = i
                         Exit For
                     End If
                 Next
-                tmpDictAnnotResize.Add(AnnotID, Tuple.Create(AnnotationResize(AnnotID).Item1, AnnotationMgr.Annotations(iAnnot).GoAnnotation.Location, AnnotationResize(AnnotID).Item3, AnnotationMgr.Annotations(iAnnot).GoAnnotation.Size,
-                                        Tuple.Create(AnnotationResize(AnnotID).Item5.Item1, New PointF(AnnotationMgr.Annotations(iAnnot).LineX1, AnnotationMgr.Annotations(iAnnot).LineY1)),
-                                        Tuple.Create(AnnotationResize(AnnotID).Item6.Item1, New PointF(AnnotationMgr.Annotations(iAnnot).LineX2, AnnotationMgr.Annotations(iAnnot).LineY2))))
+                tmpDictAnnotResize.Add(AnnotID, Tuple.Create(AnnotationResize(AnnotID).Item1, AnnotationMgr.Annotation(iAnnot).GoAnnotation.Location, AnnotationResize(AnnotID).Item3, AnnotationMgr.Annotation(iAnnot).GoAnnotation.Size,
+                                        Tuple.Create(AnnotationResize(AnnotID).Item5.Item1, New PointF(AnnotationMgr.Annotation(iAnnot).LineX1, AnnotationMgr.Annotation(iAnnot).LineY1)),
+                                        Tuple.Create(AnnotationResize(AnnotID).Item6.Item1, New PointF(AnnotationMgr.Annotation(iAnnot).LineX2, AnnotationMgr.Annotation(iAnnot).LineY2))))
             Next
             ' A new dictionary is built rather than updating entries in place, because under .NET
             ' Framework assigning to a Dictionary entry while enumerating its Keys throws
@@ -851,7 +851,7 @@ Friend Class SelectedObjects
             For Each AnnotID In AnnotationResize.Keys
                 Dim iAnnot As Integer
                 For i = 1 To AnnotationMgr.NumAnnotations
-                    If AnnotationMgr.Annotations(i).ID = AnnotID Then
+                    If AnnotationMgr.Annotation(i).ID = AnnotID Then
                         iAnnot = i
                         Exit For
                     End If

@@ -198,11 +198,11 @@ Partial Module SolveMod
                     ' it.
                     GetValveSumJctIndexOrValueFromOutFile(Index, J, RowValveIndex, OutType, 0, False, LocalJctIndex, TempValve)
                     If LocalJctIndex > 0 Then
-                        KLIndex = JctObj(LocalJctIndex).JctType()
+                        KLIndex = JctObj(LocalJctIndex).JctType
                     Else
                         ' With no live junction, the type comes from this row's object in the
                         ' current scenario.
-                        KLIndex = JctObj(MSValveSumOutput.CurrentScenarioObjIndex(J)).JctType()
+                        KLIndex = JctObj(MSValveSumOutput.CurrentScenarioObjIndex(J)).JctType
                     End If
 
                     Select Case KLIndex
@@ -242,12 +242,12 @@ Partial Module SolveMod
                     ' This routine is unique - adjust all possible variables!
                     GetValveSumJctIndexOrValueFromOutFile(Index, J, RowValveIndex, OutType, OutputTimeStep, GetDataFromTransientFile, LocalJctIndex, TempValve)
                     If LocalJctIndex > 0 Then
-                        KLIndex = JctObj(LocalJctIndex).JctType()
-                        SpecCond = JctObj(LocalJctIndex).SpecialConditionSolver()
+                        KLIndex = JctObj(LocalJctIndex).JctType
+                        SpecCond = JctObj(LocalJctIndex).SpecialConditionSolver
                         ModelStat = JctObj(LocalJctIndex).ModelStatus()
                         JctState = JctObj(LocalJctIndex).GetJctState()
                     Else
-                        KLIndex = JctObj(MSValveSumOutput.CurrentScenarioObjIndex(J)).JctType()
+                        KLIndex = JctObj(MSValveSumOutput.CurrentScenarioObjIndex(J)).JctType
                         ' Without a live object, the condition, model status and state are read
                         ' from stored output at OutputTimeStep.
                         SpecCond = GetSpecCondAndStatus(objtypesEnum.objtypeValveSummary, J, 61, OutputTimeStep)

@@ -543,7 +543,7 @@ Partial Module SolveMod
                             ' Flow control ctrl valve
                             KnownMdot = CalcControlValveMassFlowForKnownVolFlow(JctNum)
                             If KnownMdot = 0 Then
-                                Mdot = 0.07 * JctObj(JctNum).JControlValve(diaChangeEnum.diaSolver)
+                                Mdot = 0.07 * JctObj(JctNum).JControlValve.FlowControlVolFlow(diaChangeEnum.diaSolver)
                             Else
                                 Mdot = KnownMdot
                             End If

@@ -457,7 +457,7 @@ Partial Module SolveMod
       ' Example: ID 0.5 ft with one 0.05 ft layer gives 0.6 ft.
       For i = 2 To 5
         If .HTResistance(.HTResistanceOrder(i)).Applied Then
-          Temp = Temp + (.HTResistance(.HTResistanceOrder(i))(diaChangeEnum.diaSolver)) * 2.0#
+          Temp = Temp + (.HTResistance(.HTResistanceOrder(i)).ThicknessFeet(diaChangeEnum.diaSolver)) * 2.0#
         End If
       Next
 

@@ -506,7 +506,7 @@ Partial Module SolveMod
                 FORMSolutionProgress.BTN_ViewOutput.Enabled = False
                 FORMSolutionProgress.BTN_Pause.Enabled = False
                 Msg = "Copy protection not found."
-                ShowMessage(Msg, , MessageBoxIcon.Error)
+                ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Error)
             ElseIf SolverError < 0 Then
                 ErrorMessS = GetErrorMessage(SolverError)
                 AddMessageToIterateForm(ErrorMessS)

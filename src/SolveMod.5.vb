@@ -532,7 +532,7 @@ Partial Module SolveMod
                 JctObj(JctIndex).JctDoneStatus = 0
             Next
             For j = 1 To SolverLoopObj(LoopIndex).NumLegs
-                LegIndex = SolverLoopObj(LoopIndex)(j)
+                LegIndex = SolverLoopObj(LoopIndex).LegIndex(j)
                 StartJct = SolverLegObj(LegIndex).JctIndexAtEndPoint(SolverLoopObj(LoopIndex).StartingEndpoint(j))
                 NumPressAtJct = 0
                 ' Only junctions with more than two open legs can have a branch leaving the loop.
@@ -546,7 +546,7 @@ Partial Module SolveMod
                             ' Loop legs are pre-marked so the boundary walk cannot come back
                             ' through the loop.
                             For n = 1 To SolverLoopObj(LoopIndex).NumLegs
-                                SolverLegObj(SolverLoopObj(LoopIndex)(n)).LegDoneStatus = 1
+                                SolverLegObj(SolverLoopObj(LoopIndex).LegIndex(n)).LegDoneStatus = 1
                             Next
                             ReDim LegsBeingChecked(NumSolverLegObjs)
                             ReDim LegCheckedStartJctIndex(NumSolverLegObjs)

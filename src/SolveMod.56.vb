@@ -104,7 +104,7 @@ Partial Module SolveMod
                         FinRadius = .IDFeet(diaChangeEnum.diaSolverReduced) / 2
                         ' This is the outer radius of the layer in position 2. The trace flux is
                         ' applied there.
-                        FinTipRadius = FinRadius + .HTResistance(.HTResistanceOrder(2))(diaChangeEnum.diaSolver)
+                        FinTipRadius = FinRadius + .HTResistance(.HTResistanceOrder(2)).ThicknessFeet(diaChangeEnum.diaSolver)
                         r1 = FinRadius
 
                         For i = 2 To 5
@@ -112,7 +112,7 @@ Partial Module SolveMod
                             If .HTResistance(.HTResistanceOrder(i)).Applied Then
                                 TAvg = Avg_D(TempProfile(i - 1), TempProfile(i))
                                 PrevResist = r1
-                                r1 += .HTResistance(.HTResistanceOrder(i))(diaChangeEnum.diaSolver)
+                                r1 += .HTResistance(.HTResistanceOrder(i)).ThicknessFeet(diaChangeEnum.diaSolver)
                                 ' A zero-thickness layer adds no resistance and is skipped.
                                 If r1 > PrevResist Then
                                     hWaterLocal = .WallConductivity(.HTResistanceOrder(i), TAvg)
@@ -166,7 +166,7 @@ Partial Module SolveMod
                                 If hWaterLocal > 0 Then
                                     ' Case 1 is the planar form, thickness over conductivity with
                                     ' no log term.
-                                    TR(.HTResistanceOrder(i)) = .HTResistance(.HTResistanceOrder(i))(diaChangeEnum.diaSolver) / hWaterLocal / .HTResistance(.HTResistanceOrder(i)).HTAreaRatio / .DesignFactorHeatTransfer
+                                    TR(.HTResistanceOrder(i)) = .HTResistance(.HTResistanceOrder(i)).ThicknessFeet(diaChangeEnum.diaSolver) / hWaterLocal / .HTResistance(.HTResistanceOrder(i)).HTAreaRatio / .DesignFactorHeatTransfer
                                     sum_R += TR(.HTResistanceOrder(i))
                                 End If
                             End If

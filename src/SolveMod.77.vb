@@ -82,7 +82,7 @@ Partial Module SolveMod
                 Case 5 'Area change
                     ' The loss is referred to the base area by dividing by the ratio squared. For
                     ' example, K 2 with ratio 0.5 gives 8.
-                    JctConstant(JI, 0) = CSng(JE.JAreaChange(diaSolver) / JE.BaseAreaRatio ^ 2)
+                    JctConstant(JI, 0) = CSng(JE.JAreaChange.LossValue(diaSolver) / JE.BaseAreaRatio ^ 2)
 
                 Case 1
                     ' Pipe-specific K values are only recomputed on a SetAll pass.

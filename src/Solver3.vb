@@ -142,7 +142,7 @@ Module Solver3
         With NewTab
             .Name = "Pipe_Transient_Results"
             .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Transient", "", "", "", "", "", "")
-            .Tag = ToSTR(FORMOutput.GridTagPipeTransient)
+            .Tag = FORMOutput.GridTagPipeTransient
 
             .Controls.Add(FORMOutput.GRD_TransientPipeOutput)
 
@@ -485,7 +485,7 @@ Module Solver3
                                 End If
                         End Select
                     End With
-                Case ComponentData.objtypesEnum.objtypeControlValve
+                Case JunctionTypeEnum.CONTROL_VALVE
                     ' With TransientParameter_Cv other than 0, the last Cv is used directly, with
                     ' no percent scaling.
                     If .JControlValve.TransientParameter_Cv = 0 Then
@@ -606,7 +606,7 @@ Module Solver3
 
                 Case JunctionTypeEnum.DEAD_END
 
-                Case ComponentData.objtypesEnum.objtypeBalance
+                Case JunctionTypeEnum.VOLUME_BALANCE
 
                 Case JunctionTypeEnum.HEAT_EXCH
 
@@ -631,7 +631,7 @@ Module Solver3
         End Select
 
         With JctCommon
-            If .JctType = ComponentData.objtypesEnum.objtypeControlValve Then
+            If .JctType = JunctionTypeEnum.CONTROL_VALVE Then
                 ' Only Cv-based control valves are clamped at 0; every other junction type can
                 ' return a negative time.
                 If .JControlValve.TransientParameter_Cv = 1 And GetEventStartTime < 0.0# Then GetEventStartTime = 0.0#
@@ -811,7 +811,7 @@ Module Solver3
 
         MinMaxEval = -1.0E+30
         WeakestJct = 0
-        For cvct = 1 To ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeControlValve)
+        For cvct = 1 To ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE)
             JctIndex = JctControlValve(cvct).JctIndex
             ' temp is reset for each valve before the state-change test.
             temp = 0
@@ -841,7 +841,7 @@ Module Solver3
         'CHECK THE CONDITION OF EACH CONTROL VALVE AND PLACE IT IN A FAILED CONDITION WHEN IT CAN NO LONGER CONTROL
         Dim Jct As Integer
 
-        For Jct = 1 To ComponentData.NumberOfComponentTypes(ComponentData.objtypesEnum.objtypeControlValve)
+        For Jct = 1 To ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE)
             JctControlValve(Jct).JControlValve.ReviewValveCondition(CurrentTime)
         Next Jct
     End Sub
@@ -1063,7 +1063,7 @@ Module Solver3
                     Return "This event requires Junction " & .Number & " to be a Relief Valve."
 
                 Case eventEnum.eventControlValve
-                    If .JctType = ComponentData.objtypesEnum.objtypeControlValve Then
+                    If .JctType = JunctionTypeEnum.CONTROL_VALVE Then
                         Return ""
                     End If
                     Return "This event requires Junction " & .Number & " to be a Control Valve."
@@ -1111,7 +1111,7 @@ Module Solver3
                                 Return "This event checks valve percent open data. However, Junction " & .Number & " does not have percent open data."
                             End If
                             Return ""
-                        Case ComponentData.objtypesEnum.objtypeControlValve
+                        Case JunctionTypeEnum.CONTROL_VALVE
                             If .JControlValve.OpenPctInfo.NumDataPoints = 0 Then
                                 Return "This event checks valve percent open data. However, Junction " & .Number & " does not have percent open data."
                             End If
@@ -1122,7 +1122,7 @@ Module Solver3
 
                 Case eventEnum.eventValveCv, eventEnum.eventValveKv
                     Select Case .JctType
-                        Case JunctionTypeEnum.VALVE, ComponentData.objtypesEnum.objtypeControlValve, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE
+                        Case JunctionTypeEnum.VALVE, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE
                             Return ""
                     End Select
                     Return "This event requires Junction " & .Number & " to be a Valve, Control Valve, Check Valve, or Relief Valve."
@@ -1844,7 +1844,7 @@ Module Solver3
         For JctIndex = 1 To MaxJctIndex
             With JctObj(JctIndex)
                 ' Balance junctions keep their JctClosedBy text.
-                If .JctType <> ComponentData.objtypesEnum.objtypeBalance Then .JctClosedBy = ""
+                If .JctType <> JunctionTypeEnum.VOLUME_BALANCE Then .JctClosedBy = ""
             End With
 
         Next JctIndex

@@ -37,7 +37,7 @@ Partial Friend Class Tank_Form
                 ' row, and only when a junction index is set.
                 If eventArgs.X < GRD_PipeData.ColWidth(0) And eventArgs.Y > GRD_PipeData.RowHeight(0) And CurrentJctIndex > 0 Then
                     arrayIndex = Junction_Mod.GridPipeNumber(GRD_PipeData, eventArgs.Y)
-                    globalToolTipShow(ComponentData.objtypesEnum.objtypePipe, arrayIndex, GRD_PipeData, PopUpConstants.popupSelectData)
+                    globalToolTipShow(ComponentData.objtypesEnum.objtypePipe, arrayIndex, GRD_PipeData, PopUpConstants.popupSelectData, False)
                 End If
             Catch ex As Exception
             End Try

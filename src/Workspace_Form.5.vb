@@ -577,7 +577,7 @@ Partial Friend Class Workspace_Form
                 DiagramWS.Selection.Clear()
                 ' Annotations are numbered from 1. With NumAnnotations at 0 the loop does nothing.
                 For i = 1 To AnnotationMgr.NumAnnotations
-                    AnnotationMgr.Item(i).Selected = False
+                    AnnotationMgr.Annotation(i).Selected = False
                 Next
 
                 'add obj

@@ -651,7 +651,7 @@ Partial Friend Class Workspace_Form
         Next j
 
         For k = 1 To ComponentData.AnnotationMgr.NumAnnotations
-            TmpAnnotation = ComponentData.AnnotationMgr.Item(k)
+            TmpAnnotation = ComponentData.AnnotationMgr.Annotation(k)
 
             'If the Annotation is selected, plot it
             If TmpAnnotation.Selected Then

@@ -87,8 +87,8 @@ Partial Friend Class Workspace_Form
             With PipeObj(CurrentPipe)
                 Slope = 0
                 ' Equal X values would make the slope divide by zero.
-                If .get_Xwksp(PipeAnchor1) = .get_Xwksp(PipeAnchor2) Then Exit Sub
-                Slope = (.get_Ywksp(PipeAnchor1) - .get_Ywksp(PipeAnchor2)) / (.get_Xwksp(PipeAnchor1) - .get_Xwksp(PipeAnchor2))
+                If .Xwksp(PipeAnchor1) = .Xwksp(PipeAnchor2) Then Exit Sub
+                Slope = (.Ywksp(PipeAnchor1) - .Ywksp(PipeAnchor2)) / (.Xwksp(PipeAnchor1) - .Xwksp(PipeAnchor2))
             End With
         ElseIf Math.Abs(AnchorX - X) < Math.Abs(AnchorY - Y) Then
             X = AnchorX

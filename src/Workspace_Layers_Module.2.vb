@@ -86,16 +86,16 @@ Partial Module Workspace_Layers_Module
 
             'Apply layer style to annotations
             For J = 1 To AnnotationMgr.NumAnnotations
-                AnnotationMgr.Item(J).GoAnnotation.Visible = False
-                If LayersUseSimplifiedView = True AndAlso AnnotationMgr.IsAnnotationShownInCurrentScenario(AnnotationMgr.Item(J)) Then
-                    AnnotationMgr.Item(J).GoAnnotation.Visible = True
+                AnnotationMgr.Annotation(J).GoAnnotation.Visible = False
+                If LayersUseSimplifiedView = True AndAlso AnnotationMgr.IsAnnotationShownInCurrentScenario(AnnotationMgr.Annotation(J)) Then
+                    AnnotationMgr.Annotation(J).GoAnnotation.Visible = True
                 End If
                 ' Graph annotations need HideAnnotation/ShowAnnotation in addition to the
                 ' Visible flag.
-                If TypeOf AnnotationMgr.Item(J).GoAnnotation Is Graphics.AFTView_GraphAnnotation Then
-                    CType(AnnotationMgr.Item(J).GoAnnotation, Graphics.AFTView_GraphAnnotation).HideAnnotation()
-                    If LayersUseSimplifiedView = True AndAlso AnnotationMgr.IsAnnotationShownInCurrentScenario(AnnotationMgr.Item(J)) Then
-                        CType(AnnotationMgr.Item(J).GoAnnotation, Graphics.AFTView_GraphAnnotation).ShowAnnotation()
+                If TypeOf AnnotationMgr.Annotation(J).GoAnnotation Is Graphics.AFTView_GraphAnnotation Then
+                    CType(AnnotationMgr.Annotation(J).GoAnnotation, Graphics.AFTView_GraphAnnotation).HideAnnotation()
+                    If LayersUseSimplifiedView = True AndAlso AnnotationMgr.IsAnnotationShownInCurrentScenario(AnnotationMgr.Annotation(J)) Then
+                        CType(AnnotationMgr.Annotation(J).GoAnnotation, Graphics.AFTView_GraphAnnotation).ShowAnnotation()
                     End If
                 End If
             Next
