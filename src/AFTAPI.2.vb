@@ -156,7 +156,7 @@ Partial Module AFTAPI
             ScenMgrForm.CurrentScenarioPath = ComponentData.ScenarioMgr.Scenario(CloneToIndex).FullPath
             ScenMgrForm.WorkspaceScenarioPath = ComponentData.ScenarioMgr.Scenario(CloneToIndex).FullPath
             ScenMgrForm.LoadScenarioTreeView()
-            ScenMgrForm.LoadSelectedScenario(ScenMgrForm.TVW_Scenarios, failOK:=False)
+            ScenMgrForm.LoadSelectedScenario(ScenMgrForm.TVW_Scenarios, UpdateCurrentScenario:=False)
             ' Annotations are copied from the new parent's path, not from the scenario that was
             ' cloned.
             ComponentData.AnnotationMgr.SetShownAnnotSameAsScenario(CloneToParentFullPath, ScenMgrForm.CurrentScenarioPath)
@@ -397,7 +397,7 @@ Partial Module AFTAPI
                 End If
 
                 Workspace_Mod.JctChangeEffect(JctIndex, True)
-                SolveMod.SetModelStatus()
+                SolveMod.SetModelStatus(False)
                 .DiagramWS.Selection.Clear()
                 GlobalDeclarations.FORMMDI.UpdateStatusBarObjectInfo()
             End With
@@ -523,7 +523,7 @@ Partial Module AFTAPI
                 .CurrentScenarioPath = ChildFullPath
                 .WorkspaceScenarioPath = ChildFullPath
                 .LoadScenarioTreeView()
-                .LoadSelectedScenario(.TVW_Scenarios, failOK:=False)   'May require for both Current and Workspace
+                .LoadSelectedScenario(.TVW_Scenarios, UpdateCurrentScenario:=False)   'May require for both Current and Workspace
             End With
 
             ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired

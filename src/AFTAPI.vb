@@ -683,7 +683,7 @@ Partial Module AFTAPI
             End With
 
             With FORMMDI.ScenarioMgrControl1
-                .DeleteScenarioRecursive(IndexFromPath, False)
+                .DeleteScenarioRecursive(IndexFromPath, False, False)
                 If .CurrentScenarioPath = ScenarioFullPath Then
                     'move user to the workspace scenario - comment from original code
                     .CurrentScenarioPath = .WorkspaceScenarioPath

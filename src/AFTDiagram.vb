@@ -2392,7 +2392,7 @@ Imports Northwoods.Go.Draw
                 CType(ar.RealLink, GoStroke).SetPoints(lptf.ToArray)
                 ' Each pipe is snapped again and recorded with the undo action type for the
                 ' direction of rotation.
-                ar.AFTSnapToGrid(Me, If(Clockwise, UndoRedoMgr.ActionSetTypeEnum.actionSetPipeRotatedClockwise, UndoRedoMgr.ActionSetTypeEnum.actionSetPipeRotated90Plus))
+                ar.AFTSnapToGrid(Me, If(Clockwise, UndoRedoMgr.ActionSetTypeEnum.actionSetRotateSelRight, UndoRedoMgr.ActionSetTypeEnum.actionSetRotateSelLeft))
             Else
             End If
         Next

@@ -588,6 +588,11 @@ Imports Northwoods.Go.GoObject
         End If
     End Sub
 
+    ' Drops the selection state a copy brings over from a selected workspace pipe.
+    Friend Sub ClearSelPoints()
+        Selected = False
+    End Sub
+
     Friend Sub ShowProperties()
         ' modify properties of pipe
         ShowMessage("Properties for FlowLink NYI", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))

@@ -66,7 +66,7 @@ Partial Friend Class AS_CostUC
 
         Dim rv As Boolean
 
-        With CostData.bho
+        With CostData.CostInfo
 
             ' Without a known unit the life is shown blank rather than as a number with no unit.
             If CommonStrings.UnitsExist(.SystemLifeUnits) Then
@@ -259,7 +259,7 @@ Partial Friend Class AS_CostUC
     Private Sub BTN_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
         Optimization_Mod.OptimizationData.CopyMeFrom(OptCtrlBack)
-        CostData.bho.CopyMeFrom(CostSettingsBack, False)
+        CostData.CostInfo.CopyMeFrom(CostSettingsBack, False)
 
 
     End Sub
@@ -283,7 +283,7 @@ Partial Friend Class AS_CostUC
         ' values, not the last stored ones.
         Transfer_OptimizationData()
         OldOptControlData.CopyMeFrom(OptimizationData)
-        OldCostSettings.CopyMeFrom(CostData.bho)
+        OldCostSettings.CopyMeFrom(CostData.CostInfo)
 
         LoadOptControlDefaults(OptimizationData, _
                 True, _
@@ -294,7 +294,7 @@ Partial Friend Class AS_CostUC
         DefaultOptControlData.CopyMeFrom(OptimizationData)
 
         OptimizationData.CopyMeFrom(OldOptControlData)
-        CostData.bho.CopyMeFrom(OldCostSettings)
+        CostData.CostInfo.CopyMeFrom(OldCostSettings)
 
 
         Dim i As Integer
@@ -336,14 +336,14 @@ Partial Friend Class AS_CostUC
                 ' held.
                 OptimizationData.OptimizeLevel = optlevelEnum.optlevelNone
 
-                BeforeCategory = CostData.bho.CostDataType
-                If CostData.bho.NumCostTypes > 0 Then BeforeSingleType = CostData.bho.CostType(1)
+                BeforeCategory = CostData.CostInfo.CostDataType
+                If CostData.CostInfo.NumCostTypes > 0 Then BeforeSingleType = CostData.CostInfo.CostType(1)
 
                 Transfer_CostData()
                 SetOptControlStatus()
 
-                AfterCategory = CostData.bho.CostDataType
-                If CostData.bho.NumCostTypes > 0 Then AfterSingleType = CostData.bho.CostType(1)
+                AfterCategory = CostData.CostInfo.CostDataType
+                If CostData.CostInfo.NumCostTypes > 0 Then AfterSingleType = CostData.CostInfo.CostType(1)
 
         End Select
 
@@ -473,14 +473,14 @@ Partial Friend Class AS_CostUC
 
         ' In energy-only use the category is always monetary. Index 0 is monetary because
         ' LoadOptimizationObjectives adds categories starting from monetary.
-        If (FormUsage = optctrlFormUsageEnergyOnly) And Not ObjType = optobjCatMonetary Then
+        If (FormUsage = optctrlFormUsageEnergyOnly) And Not ObjType = optobjCategoryEnum.optobjCatMonetary Then
             'always force monetary when EO
             CMB_ObjectiveType.SelectedIndex = 0
-            ObjType = optobjCatMonetary
+            ObjType = optobjCategoryEnum.optobjCatMonetary
         End If
 
         Select Case ObjType
-            Case optobjCatMonetary
+            Case optobjCategoryEnum.optobjCatMonetary
                 LST_ObjectivesExclusive.Visible = False
                 With LST_Objectives
                     .BindStart()
@@ -596,7 +596,7 @@ Partial Friend Class AS_CostUC
 
         ' The backups Cancel restores are taken here.
         OptCtrlBack.CopyMeFrom(OptimizationData)
-        CostSettingsBack.CopyMeFrom(CostData.bho, False)
+        CostSettingsBack.CopyMeFrom(CostData.CostInfo, False)
 
         ' Same As Parent is hidden at complexity level 100 or above and disabled for scenario 1.
         If ComplexityLevel >= 100 Then BTN_SameAsParent.Visible = False
@@ -754,7 +754,7 @@ Partial Friend Class AS_CostUC
         Dim ObjIndex As Integer
         Dim j As Integer
 
-        With CostData.bho
+        With CostData.CostInfo
             ClearOptions(FRM_Optimize)
 
             Select Case .CostLevel
@@ -872,7 +872,7 @@ Partial Friend Class AS_CostUC
             End If
         End With
 
-        With CostData.bho
+        With CostData.CostInfo
 
             ' Here a non-numeric life is always passed to ConvertToNumber. Transfer_CostData
             ' instead keeps the old value.
@@ -925,7 +925,7 @@ Partial Friend Class AS_CostUC
     ''' </summary>
     Private Sub Transfer_CostData()
 
-        With CostData.bho
+        With CostData.CostInfo
 
             ' With neither button checked, CostLevel keeps its previous value.
             If OPT_Optimize_DoNotOptimize.Checked Then
@@ -1238,8 +1238,8 @@ Partial Friend Class AS_CostUC
                 ' A blank life is filled from the stored value, or 0 when none is stored. For
                 ' example, a stored 20 shows "20".
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.SystemLife > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.SystemLife)
+                    If CostData.CostInfo.SystemLife > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.SystemLife)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1250,8 +1250,8 @@ Partial Friend Class AS_CostUC
                 .Text = currInterestText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.InterestRate > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.InterestRate)
+                    If CostData.CostInfo.InterestRate > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.InterestRate)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1262,8 +1262,8 @@ Partial Friend Class AS_CostUC
                 .Text = currInflationText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.InflationRate > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.InflationRate)
+                    If CostData.CostInfo.InflationRate > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.InflationRate)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1275,8 +1275,8 @@ Partial Friend Class AS_CostUC
                 ' Max initial cost and energy cost stay blank when the stored value is not above
                 ' 0.
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.MaxInitialCost > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.MaxInitialCost)
+                    If CostData.CostInfo.MaxInitialCost > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.MaxInitialCost)
                     End If
                 End If
             End With
@@ -1284,8 +1284,8 @@ Partial Friend Class AS_CostUC
             With TXT_EnergyCost
                 .Text = currEnergyCostText
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.EnergyCostValue > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.EnergyCostValue)
+                    If CostData.CostInfo.EnergyCostValue > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.EnergyCostValue)
                     End If
                 End If
             End With
@@ -1342,8 +1342,8 @@ Partial Friend Class AS_CostUC
                 .Text = currLifeText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.SystemLife > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.SystemLife)
+                    If CostData.CostInfo.SystemLife > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.SystemLife)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1355,8 +1355,8 @@ Partial Friend Class AS_CostUC
                 .Text = currInterestText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.InterestRate > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.InterestRate)
+                    If CostData.CostInfo.InterestRate > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.InterestRate)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1367,8 +1367,8 @@ Partial Friend Class AS_CostUC
                 .Text = currInflationText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.InflationRate > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.InflationRate)
+                    If CostData.CostInfo.InflationRate > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.InflationRate)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1378,8 +1378,8 @@ Partial Friend Class AS_CostUC
             With TXT_MaxInitialCost
                 .Text = currMaxInitalCostText
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.MaxInitialCost > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.MaxInitialCost)
+                    If CostData.CostInfo.MaxInitialCost > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.MaxInitialCost)
                     End If
                 End If
             End With
@@ -1387,8 +1387,8 @@ Partial Friend Class AS_CostUC
             With TXT_EnergyCost
                 .Text = currEnergyCostText
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.EnergyCostValue > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.EnergyCostValue)
+                    If CostData.CostInfo.EnergyCostValue > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.EnergyCostValue)
                     End If
                 End If
             End With
@@ -1446,8 +1446,8 @@ Partial Friend Class AS_CostUC
                 .Text = currLifeText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.SystemLife > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.SystemLife)
+                    If CostData.CostInfo.SystemLife > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.SystemLife)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1459,8 +1459,8 @@ Partial Friend Class AS_CostUC
                 .Text = currInterestText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.InterestRate > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.InterestRate)
+                    If CostData.CostInfo.InterestRate > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.InterestRate)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1471,8 +1471,8 @@ Partial Friend Class AS_CostUC
                 .Text = currInflationText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.InflationRate > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.InflationRate)
+                    If CostData.CostInfo.InflationRate > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.InflationRate)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1483,8 +1483,8 @@ Partial Friend Class AS_CostUC
                 .Text = currMaxInitalCostText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.MaxInitialCost > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.MaxInitialCost)
+                    If CostData.CostInfo.MaxInitialCost > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.MaxInitialCost)
                     End If
                 End If
             End With
@@ -1493,8 +1493,8 @@ Partial Friend Class AS_CostUC
                 .Text = currEnergyCostText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.EnergyCostValue > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.EnergyCostValue)
+                    If CostData.CostInfo.EnergyCostValue > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.EnergyCostValue)
                     End If
                 End If
             End With
@@ -1546,8 +1546,8 @@ Partial Friend Class AS_CostUC
                 .Text = currLifeText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.SystemLife > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.SystemLife)
+                    If CostData.CostInfo.SystemLife > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.SystemLife)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1559,8 +1559,8 @@ Partial Friend Class AS_CostUC
                 .Text = currInterestText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.InterestRate > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.InterestRate)
+                    If CostData.CostInfo.InterestRate > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.InterestRate)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1571,8 +1571,8 @@ Partial Friend Class AS_CostUC
                 .Text = currInflationText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.InflationRate > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.InflationRate)
+                    If CostData.CostInfo.InflationRate > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.InflationRate)
                     Else
                         .Text = CommonStrings.ToSTR(0)
                     End If
@@ -1583,8 +1583,8 @@ Partial Friend Class AS_CostUC
                 .Text = currMaxInitalCostText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.MaxInitialCost > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.MaxInitialCost)
+                    If CostData.CostInfo.MaxInitialCost > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.MaxInitialCost)
                     End If
                 End If
             End With
@@ -1593,8 +1593,8 @@ Partial Friend Class AS_CostUC
                 .Text = currEnergyCostText
 
                 If String.IsNullOrEmpty(.Text) Then
-                    If CostData.bho.EnergyCostValue > 0 Then
-                        .Text = CommonStrings.ToSTR(CostData.bho.EnergyCostValue)
+                    If CostData.CostInfo.EnergyCostValue > 0 Then
+                        .Text = CommonStrings.ToSTR(CostData.CostInfo.EnergyCostValue)
                     End If
                 End If
             End With
@@ -1616,7 +1616,7 @@ Partial Friend Class AS_CostUC
 
 
         OldOptControlData.CopyMeFrom(OptimizationData)
-        OldCostSettings.CopyMeFrom(CostData.bho)
+        OldCostSettings.CopyMeFrom(CostData.CostInfo)
 
         Select Case e.ClickedItem.Name
             Case mOptimizationType.Name
@@ -1642,7 +1642,7 @@ Partial Friend Class AS_CostUC
 
         ' CostData.bho is restored after the controls are reloaded. Parent cost values stay on
         ' screen, while the stored cost data keeps the earlier values until the next transfer.
-        CostData.bho.CopyMeFrom(OldCostSettings)
+        CostData.CostInfo.CopyMeFrom(OldCostSettings)
 
         Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub

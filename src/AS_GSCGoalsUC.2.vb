@@ -71,7 +71,7 @@ Partial Friend Class AS_GSCGoalsUC
 
         ' The weight column is only shown when weighting mode is 2 or 3. TransferGSCParameters
         ' ignores it in modes 0 and 1.
-        Select Case NearInteger(GoalsData.bhl.DOTCtrlData(24).ParamVal, True)
+        Select Case NearInteger(GoalsData.GoalSeekControl.DOTCtrlData(24).ParamVal, True)
             Case 0, 1
                 GRD_Goals.ColHidden(13) = True
         End Select
@@ -391,7 +391,7 @@ Partial Friend Class AS_GSCGoalsUC
             ' Must match the check in SetInitialInfo. Modes 0 and 1 hide column 13 and force each
             ' weight to 1. Modes 2 and 3 read the weight from column 13, so column 13 holding 0.5
             ' stores 0.5. Any other mode sets no weight here.
-            Select Case NearInteger(GoalsData.bhl.DOTCtrlData(24).ParamVal, True)
+            Select Case NearInteger(GoalsData.GoalSeekControl.DOTCtrlData(24).ParamVal, True)
                 Case 0, 1 'Single Goal
                     GoalsData.GoalSeekManager.GoalObj(index).GoalWeighting = 1
                 Case 2, 3

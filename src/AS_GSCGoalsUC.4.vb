@@ -579,7 +579,7 @@ Partial Friend Class AS_GSCGoalsUC
         Dim Index As Integer
 
         'get backup
-        GSCOptimizationBack.CopyMeFrom(GoalsData.bhl)
+        GSCOptimizationBack.CopyMeFrom(GoalsData.GoalSeekControl)
 
         'fill boolean arrays
         If GoalsData.GoalSeekManager.NumVariables > 0 Then
@@ -610,7 +610,7 @@ Partial Friend Class AS_GSCGoalsUC
         Dim Index As Integer
 
         'load backup
-        GoalsData.bhl.CopyMeFrom(GSCOptimizationBack)
+        GoalsData.GoalSeekControl.CopyMeFrom(GSCOptimizationBack)
 
         'set apply
         If GoalsData.GoalSeekManager.NumVariables > 0 Then

@@ -164,11 +164,11 @@ Partial Class AS_GSCNumericalCtrlsUC
                 ' only for the INI write. Afterwards bhl gets its earlier contents back. The
                 ' screen keeps showing the values, but they reach the data only through
                 ' TransferData.
-                ControlSettings.CopyMeFrom(NumericCtrlsData.bhl)
+                ControlSettings.CopyMeFrom(NumericCtrlsData.GoalSeekControl)
                 'Filling the structure with the displayed user Control parameters.
                 TransferGSCOptParameters()
                 FileIO_Mod.Write_INI_GSCPreferences()
-                NumericCtrlsData.bhl.CopyMeFrom(ControlSettings)
+                NumericCtrlsData.GoalSeekControl.CopyMeFrom(ControlSettings)
 
                 Cursor.Current = System.Windows.Forms.Cursors.Default
             End If
@@ -342,14 +342,14 @@ Partial Class AS_GSCNumericalCtrlsUC
         ' The defaults pass through bhl only to fill the controls, and bhl gets its earlier
         ' contents back at the end. The defaults become data only when TransferData reads the
         ' controls.
-        ControlSettings.CopyMeFrom(NumericCtrlsData.bhl)
+        ControlSettings.CopyMeFrom(NumericCtrlsData.GoalSeekControl)
 
-        Optimization_Mod.LoadOptControlDefaults(NumericCtrlsData.bhl, True, False, True, True)
+        Optimization_Mod.LoadOptControlDefaults(NumericCtrlsData.GoalSeekControl, True, False, True, True)
         LoadGSCOptParameters()
 
         LBL_Description.Text = ""
 
-        NumericCtrlsData.bhl.CopyMeFrom(ControlSettings)
+        NumericCtrlsData.GoalSeekControl.CopyMeFrom(ControlSettings)
     End Sub
 
     Private Sub GSCForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
@@ -375,7 +375,7 @@ Partial Class AS_GSCNumericalCtrlsUC
     End Sub
 
     Private Sub LoadGSCOptParameters()
-        With NumericCtrlsData.bhl
+        With NumericCtrlsData.GoalSeekControl
 
             ' Combo boxes with Sorted set order their items by text, so list positions do not
             ' follow the values. Setting SelectedIndex to 0 picks whichever text sorts first, and
@@ -425,7 +425,7 @@ Partial Class AS_GSCNumericalCtrlsUC
 
                 ' Only a stored 0 selects list value 0. Every other stored value, including values
                 ' other than -1, selects -1.
-                If CommonNumbers.NearLong(NumericCtrlsData.bhl.DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlIGRAD).ParamVal, True) = 0 Then
+                If CommonNumbers.NearLong(NumericCtrlsData.GoalSeekControl.DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlIGRAD).ParamVal, True) = 0 Then
                     .SelectedIndex = Me.CMB_GradientMethod.RENVEVIAListGetIndex(0)
                 Else
                     .SelectedIndex = Me.CMB_GradientMethod.RENVEVIAListGetIndex(-1)
@@ -636,11 +636,11 @@ Partial Class AS_GSCNumericalCtrlsUC
             DescText = "Description: "
             If CtrlIndex > 0 Then
                 If ctrl.Tag.GetType Is GetType(Optimization_Mod.DOTCtrlEnum) Then
-                    DescText &= NumericCtrlsData.bhl.DOTCtrlData(CtrlIndex).ParamDescription
+                    DescText &= NumericCtrlsData.GoalSeekControl.DOTCtrlData(CtrlIndex).ParamDescription
                 ElseIf ctrl.Tag.GetType Is GetType(Optimization_Mod.GACtrlEnum) Then
-                    DescText &= NumericCtrlsData.bhl.GACtrlData(CtrlIndex).ParamDescription
+                    DescText &= NumericCtrlsData.GoalSeekControl.GACtrlData(CtrlIndex).ParamDescription
                 ElseIf ctrl.Tag.GetType Is GetType(Optimization_Mod.PSCtrlEnum) Then
-                    DescText &= NumericCtrlsData.bhl.PSCtrlData(CtrlIndex).ParamDescription
+                    DescText &= NumericCtrlsData.GoalSeekControl.PSCtrlData(CtrlIndex).ParamDescription
                 End If
             ElseIf CtrlIndex = -1 Then
                 ' Index -1 gets this fixed text whatever the Tag's type is.
@@ -656,7 +656,7 @@ Partial Class AS_GSCNumericalCtrlsUC
 
     Private Sub TransferGSCOptParameters()
 
-        With NumericCtrlsData.bhl
+        With NumericCtrlsData.GoalSeekControl
             .DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlFDCH).ParamVal = CommonNumbers.CDouble(TXT_RelativeFiniteDifference.Text, False, False)
             .DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlFDCHM).ParamVal = CommonNumbers.CDouble(TXT_AbsoluteFiniteDifference.Text, False, False)
 
@@ -745,18 +745,18 @@ Partial Class AS_GSCNumericalCtrlsUC
                 ' A group qualifies for max/min goals only if it has no subgroups and holds pipes
                 ' or junctions but not both. Pipe groups get type 0. Junction groups also need a
                 ' type above 0 from GetGroupType.
-                If WkspGroups.Item(I).NumSubGroups > 0 Then Continue For
-                If WkspGroups.Item(I).NumPipes > 0 And WkspGroups.Item(I).NumJcts() > 0 Then Continue For
+                If WkspGroups.Group(I).NumSubGroups > 0 Then Continue For
+                If WkspGroups.Group(I).NumPipes > 0 And WkspGroups.Group(I).NumJcts() > 0 Then Continue For
 
-                If WkspGroups.Item(I).NumPipes > 0 Then
+                If WkspGroups.Group(I).NumPipes > 0 Then
                     NumValidGroupMaxMinGoals += 1
-                    GroupsSortedValidMaxMinGoals(NumValidGroupMaxMinGoals) = WkspGroups.Item(I).GroupName
+                    GroupsSortedValidMaxMinGoals(NumValidGroupMaxMinGoals) = WkspGroups.Group(I).GroupName
                     GroupSortedMaxMinGoalTypes(NumValidGroupMaxMinGoals) = 0
-                ElseIf WkspGroups.Item(I).NumJcts() > 0 Then
+                ElseIf WkspGroups.Group(I).NumJcts() > 0 Then
                     J = GetGroupType(I, True)
                     If J > 0 Then
                         NumValidGroupMaxMinGoals += 1
-                        GroupsSortedValidMaxMinGoals(NumValidGroupMaxMinGoals) = WkspGroups.Item(I).GroupName
+                        GroupsSortedValidMaxMinGoals(NumValidGroupMaxMinGoals) = WkspGroups.Group(I).GroupName
                         GroupSortedMaxMinGoalTypes(NumValidGroupMaxMinGoals) = J
                     End If
                 End If
@@ -768,12 +768,12 @@ Partial Class AS_GSCNumericalCtrlsUC
             NumValidGroupSumGoals = 0
             ReDim GroupsSortedValidSumGoals(WkspGroups.NumGroups)
             For I = 1 To WkspGroups.NumGroups
-                If WkspGroups.Item(I).NumSubGroups > 0 Then Continue For
+                If WkspGroups.Group(I).NumSubGroups > 0 Then Continue For
                 ' Sum goals accept mixed groups. Only groups with subgroups, or with no pipes and
                 ' no junctions, are left out.
-                If WkspGroups.Item(I).NumPipes > 0 Or WkspGroups.Item(I).NumJcts() > 0 Then
+                If WkspGroups.Group(I).NumPipes > 0 Or WkspGroups.Group(I).NumJcts() > 0 Then
                     NumValidGroupSumGoals += 1
-                    GroupsSortedValidSumGoals(NumValidGroupSumGoals) = WkspGroups.Item(I).GroupName
+                    GroupsSortedValidSumGoals(NumValidGroupSumGoals) = WkspGroups.Group(I).GroupName
                 End If
             Next I
             If NumValidGroupSumGoals > 1 Then CommonSort.Sort_String_Array(GroupsSortedValidSumGoals, NumValidGroupSumGoals)
@@ -961,7 +961,7 @@ Partial Class AS_GSCNumericalCtrlsUC
 
         Dim I As Integer
 
-        GSCOptimizationBack.CopyMeFrom(NumericCtrlsData.bhl)
+        GSCOptimizationBack.CopyMeFrom(NumericCtrlsData.GoalSeekControl)
 
         If NumericCtrlsData.GoalSeekManager.NumVariables > 0 Then
             ReDim VarBack(NumericCtrlsData.GoalSeekManager.NumVariables)
@@ -983,7 +983,7 @@ Partial Class AS_GSCNumericalCtrlsUC
 
         Dim I As Integer
 
-        NumericCtrlsData.bhl.CopyMeFrom(GSCOptimizationBack)
+        NumericCtrlsData.GoalSeekControl.CopyMeFrom(GSCOptimizationBack)
 
         ' The loops use the current counts, so the number of variables and goals must not have
         ' grown since BackupData.
@@ -1067,14 +1067,14 @@ Partial Class AS_GSCNumericalCtrlsUC
         ' The INI values pass through bhl only to fill the controls, and bhl is put back from
         ' CurrOptimizationSettings afterwards. The INI values reach the data only through
         ' TransferData.
-        CurrOptimizationSettings.CopyMeFrom(NumericCtrlsData.bhl)
+        CurrOptimizationSettings.CopyMeFrom(NumericCtrlsData.GoalSeekControl)
 
-        FileIO_Mod.Read_INI_GSCPreferences(NumericCtrlsData.bhl)
+        FileIO_Mod.Read_INI_GSCPreferences(NumericCtrlsData.GoalSeekControl)
         LoadGSCOptParameters()
 
         LBL_Description.Text = ""
         LBL_Description.Visible = True
-        NumericCtrlsData.bhl.CopyMeFrom(CurrOptimizationSettings)
+        NumericCtrlsData.GoalSeekControl.CopyMeFrom(CurrOptimizationSettings)
 
         Cursor.Current = System.Windows.Forms.Cursors.Default
 

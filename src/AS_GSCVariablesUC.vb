@@ -196,7 +196,7 @@ Partial Friend Class AS_GSCVariablesUC
             End If
 
             ' Runs whatever the answer, and even when the grid was already empty.
-            VariablesData.bhl.DOTCtrlData(26).ParamVal = 0
+            VariablesData.GoalSeekControl.DOTCtrlData(26).ParamVal = 0
         End With
     End Sub
 
@@ -229,7 +229,7 @@ Partial Friend Class AS_GSCVariablesUC
             ' Applies the same reset as Delete All once fewer than two rows count as selected in
             ' the Apply column.
             If CommonControls.NumberOfSelectedItemsInGrid(GRD_Variables, 1) < 2 Then
-                VariablesData.bhl.DOTCtrlData(26).ParamVal = 0
+                VariablesData.GoalSeekControl.DOTCtrlData(26).ParamVal = 0
             End If
         End With
     End Sub
@@ -1289,7 +1289,7 @@ Partial Friend Class AS_GSCVariablesUC
     ''' </summary>
     Private Sub BackupData()
 
-        GSCOptimizationBack.CopyMeFrom(VariablesData.bhl)
+        GSCOptimizationBack.CopyMeFrom(VariablesData.GoalSeekControl)
         Dim i As Integer
 
         If VariablesData.GoalSeekManager.NumVariables > 0 Then
@@ -1315,7 +1315,7 @@ Partial Friend Class AS_GSCVariablesUC
     Friend Sub RestoreData()
         Dim i As Integer
 
-        VariablesData.bhl.CopyMeFrom(GSCOptimizationBack)
+        VariablesData.GoalSeekControl.CopyMeFrom(GSCOptimizationBack)
 
         If VariablesData.GoalSeekManager.NumVariables > 0 Then
             For i = 1 To VariablesData.GoalSeekManager.NumVariables

@@ -88,10 +88,10 @@ Friend Class AS_IterationsUC
 		Dim DefGen As CodeBase.ComponentData.SolutionInfo
 		' bhm is held in DefGen before the defaults are read into it, and assigned back after the
 		' controls are filled. The controls keep the loaded defaults.
-		DefGen = IterationData.bhm
-		LoadSolutionCtrlPrefDefaults(IterationData.bhm, False)
+		DefGen = IterationData.SolutionCtrlInfo
+		LoadSolutionCtrlPrefDefaults(IterationData.SolutionCtrlInfo, False)
 		Load_SolutionData()
-		IterationData.bhm = DefGen
+		IterationData.SolutionCtrlInfo = DefGen
 	End Sub
 
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
@@ -239,7 +239,7 @@ Friend Class AS_IterationsUC
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
             Dim DefGen As CodeBase.ComponentData.SolutionInfo
-            DefGen = IterationData.bhm
+            DefGen = IterationData.SolutionCtrlInfo
             ' The controls are copied into bhm and pushed to the external objects before the
             ' preferences file is written, so the file receives what the window shows.
             TransferSolutionData()
@@ -248,7 +248,7 @@ Friend Class AS_IterationsUC
             Write_INI_SolutionPreferences()
             ' bhm is assigned back after writing. TransferSolutionData has already set
             ' FORMMDI.Iteration by this point.
-            IterationData.bhm = DefGen
+            IterationData.SolutionCtrlInfo = DefGen
             ' put the cursor back and get out
             System.Windows.Forms.Cursor.Current = Cursors.Default
 
@@ -346,7 +346,7 @@ Friend Class AS_IterationsUC
     Private Sub Load_SolutionData()
         Dim ret As Boolean
 
-        With IterationData.bhm
+        With IterationData.SolutionCtrlInfo
             ' relaxation options
             Select Case .RelaxationType
                 Case 0
@@ -504,13 +504,13 @@ Friend Class AS_IterationsUC
     End Sub
 
     Private Sub TransferMethod(ByRef CompleteDefinition As Boolean)
-        With IterationData.bhm
+        With IterationData.SolutionCtrlInfo
 
         End With
     End Sub
 
     Private Sub TransferGeneral(ByRef CompleteDefinition As Boolean)
-        With IterationData.bhm
+        With IterationData.SolutionCtrlInfo
 
             ' relaxation options
             If OPT_Relax_Automatic.Checked = True Then
@@ -628,10 +628,10 @@ Friend Class AS_IterationsUC
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         ' Same pattern as the application defaults: read into bhm, show in the controls, then
         ' assign DefGen back.
-        DefGen = IterationData.bhm
-        Read_INI_SolutionPreferences(IterationData.bhm)
+        DefGen = IterationData.SolutionCtrlInfo
+        Read_INI_SolutionPreferences(IterationData.SolutionCtrlInfo)
         Load_SolutionData()
-        IterationData.bhm = DefGen
+        IterationData.SolutionCtrlInfo = DefGen
         System.Windows.Forms.Cursor.Current = Cursors.Default
 
     End Sub
@@ -682,9 +682,9 @@ Friend Class AS_IterationsUC
         ' Every menu item reloads the controls from bhm, whichever item was clicked.
         Me.Cursor = Cursors.WaitCursor
         Dim DefIteration As ComponentData.SolutionInfo
-        DefIteration = IterationData.bhm
+        DefIteration = IterationData.SolutionCtrlInfo
         Load_SolutionData()
-        IterationData.bhm = DefIteration
+        IterationData.SolutionCtrlInfo = DefIteration
         Me.Cursor = Cursors.Default
 
     End Sub

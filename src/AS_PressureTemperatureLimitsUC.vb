@@ -109,7 +109,7 @@ Public Class AS_PressureTemperatureLimitsUC
     ''' </summary>
     Private Sub Load_PressureTemperatureLimits()
 
-        With PressureTemperatureLimitsData.bhm
+        With PressureTemperatureLimitsData.SolutionCtrlInfo
 
             TXT_MaximumTemperatureLimit.Text = ""
             TXT_MinimumTemperatureLimit.Text = ""
@@ -195,7 +195,7 @@ Public Class AS_PressureTemperatureLimitsUC
         'This procedure will check the condition of the fields that collect input data and enable the
         'transfer of that data to the appropriate data array to be used when solving the problem
 
-        With PressureTemperatureLimitsData.bhm
+        With PressureTemperatureLimitsData.SolutionCtrlInfo
 
             .MaxTemperatureLimit = -10000 'variable.value < -10000 will be used as a signal lower than all
             .MinTemperatureLimit = -10000 'the permissible values that would indicate the value is not used.

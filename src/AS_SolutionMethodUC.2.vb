@@ -106,15 +106,15 @@ Partial Friend Class AS_SolutionMethodUC
         If EXE_Mode Then On Error Resume Next
         'Save the solution control info, since we only want to change the preference
         'options and not solution control settings
-        solutionData = SolutionMethodData.bhm
+        solutionData = SolutionMethodData.SolutionCtrlInfo
 
-        Call ComponentData.LoadSolutionCtrlPrefDefaults(SolutionMethodData.bhm)
+        Call ComponentData.LoadSolutionCtrlPrefDefaults(SolutionMethodData.SolutionCtrlInfo)
 
         ' Load_SolutionData must run before the saved bhm is put back. The controls then show the
         ' preference defaults, while the solution control settings stay as they were.
         Load_SolutionData()
 
-        SolutionMethodData.bhm = solutionData
+        SolutionMethodData.SolutionCtrlInfo = solutionData
 
 
     End Sub
@@ -305,7 +305,7 @@ Partial Friend Class AS_SolutionMethodUC
 
             'Save the solution control info, since we only want to change the preference
             'options and not solution control settings
-            solutionDataInfo = SolutionMethodData.bhm
+            solutionDataInfo = SolutionMethodData.SolutionCtrlInfo
 
             'Convert current layout solution control values to componentData.theTrans values
             Call TransferSolutionData(SolutionControlDataBlock.All)
@@ -314,7 +314,7 @@ Partial Friend Class AS_SolutionMethodUC
 
             'now write the new defaults to the INI file
             Call Write_INI_SolutionPreferences()
-            SolutionMethodData.bhm = solutionDataInfo
+            SolutionMethodData.SolutionCtrlInfo = solutionDataInfo
 
             Cursor.Current = Cursors.Default
 

@@ -102,7 +102,7 @@ Partial Friend Class AS_SolutionMethodUC
         Dim SUCCESS As Boolean
         Dim ErrorMessage As String
 
-        With SolutionMethodData.bhm
+        With SolutionMethodData.SolutionCtrlInfo
 
             ' Load the Pressure Tolerance Data
             TXT_Pressure_Tolerance_Absolute.Text = vbNullString

@@ -1,6 +1,16 @@
 Partial Class AS_SolutionMethodUC
     Inherits System.Windows.Forms.UserControl
 
+    ' Blocks of solution control data TransferSolutionData can store, numbered as in AS_ToleranceUC
+    ' and AS_IterationsUC.
+    Friend Enum SolutionControlDataBlock
+        All = 0
+        Method = 1
+        Tolerance = 2
+        General = 3
+        Special = 4
+    End Enum
+
     'Functions to check validity of input before exiting form.
 
     Friend Function DataOnCloseOK() As Boolean
@@ -104,7 +114,7 @@ Partial Class AS_SolutionMethodUC
     End Sub
 
     Private Sub TransferMethod(ByRef CompleteDefinition As Boolean)
-        With SolutionMethodData.bhm
+        With SolutionMethodData.SolutionCtrlInfo
             .UseRecommendedMethod = OPT_Recommended.Checked
             .SolutionMethod = SolutionMethodFromIndex()
             .IncremType = GetIncremType()
@@ -178,7 +188,7 @@ Partial Class AS_SolutionMethodUC
 
         'Transfer Tolerances for Each Type
         'Pressure
-        With SolutionMethodData.bhm
+        With SolutionMethodData.SolutionCtrlInfo
             .AbsPressure = CommonNumbers.CSingle(TXT_Pressure_Tolerance_Absolute.Text, False, False)
             .RelPressure = CommonNumbers.CSingle(TXT_Pressure_Tolerance_Relative.Text, False, False)
             If OPT_PressureToleranceType_Absolute.Checked Then
@@ -286,7 +296,7 @@ Partial Class AS_SolutionMethodUC
     End Sub
 
     Private Sub TransferGeneral(ByRef CompleteDefinition As Boolean)
-        With SolutionMethodData.bhm
+        With SolutionMethodData.SolutionCtrlInfo
             'Relaxation Factors
             If OPT_Relax_Automatic.Checked Then
                 .RelaxationType = RelaxationTypeEnum.AutomaticRelax

@@ -9,7 +9,7 @@ Partial Friend Class AS_SolutionMethodUC
         Dim ValReal As Single
         Dim ValInt, i As Integer
 
-        With SolutionMethodData.bhm
+        With SolutionMethodData.SolutionCtrlInfo
 
             ' A count of zero or less, including text that converts to zero, is replaced by 10
             ' before it reaches any heat exchanger.
@@ -185,12 +185,12 @@ Partial Friend Class AS_SolutionMethodUC
         If Dummy = -1 Then Exit Sub
 
         Cursor.Current = Cursors.WaitCursor
-        tmpsolutionMethod = SolutionMethodData.bhm
+        tmpsolutionMethod = SolutionMethodData.SolutionCtrlInfo
 
-        Read_INI_SolutionPreferences(SolutionMethodData.bhm)
+        Read_INI_SolutionPreferences(SolutionMethodData.SolutionCtrlInfo)
         Load_SolutionData()
 
-        SolutionMethodData.bhm = tmpsolutionMethod
+        SolutionMethodData.SolutionCtrlInfo = tmpsolutionMethod
         Cursor.Current = Cursors.Default
 
     End Sub
@@ -468,9 +468,9 @@ Partial Friend Class AS_SolutionMethodUC
 
         Me.Cursor = Cursors.WaitCursor
 
-        tmpsolutionMethod = SolutionMethodData.bhm
+        tmpsolutionMethod = SolutionMethodData.SolutionCtrlInfo
         Load_SolutionData()
-        SolutionMethodData.bhm = tmpsolutionMethod
+        SolutionMethodData.SolutionCtrlInfo = tmpsolutionMethod
 
         Me.Cursor = Cursors.Default
 

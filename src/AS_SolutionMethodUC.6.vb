@@ -5,6 +5,18 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Class AS_SolutionMethodUC
     Inherits System.Windows.Forms.UserControl
 
+    ' Row data of the advanced parameters grid, as in AS_ToleranceUC and AS_IterationsUC.
+    Private Enum grdAdvancedEnum
+        grdAdvHeader = 0
+        grdAdvCheckResRelax
+        grdAdvResRelTol
+        grdAdvDisableMassBal
+        grdAdvDisableEnergyBal
+        grdAdvDisableEnthalpyMatch
+        grdAdvUseImprovedStagStatic
+        grdAdvMinPressure
+    End Enum
+
 #Region " ----- Advanced Parameters (Initializing)----- "
 
     ''' <summary>
@@ -78,7 +90,7 @@ Partial Class AS_SolutionMethodUC
             .Cell(CellPropertySettings.flexcpAlignment, 0, 0, 0, .Cols - 1) = AlignmentSettings.flexAlignCenterCenter
         End With
 
-        With SolutionMethodData.bhm
+        With SolutionMethodData.SolutionCtrlInfo
             Row = GridRowForObjIndex(GRD_AdvancedParams, 1, 1)
             ' True is the default, so it shows checked with "Yes". False is the only case that
             ' leaves the box unchecked, showing "No".
@@ -349,11 +361,11 @@ Partial Class AS_SolutionMethodUC
         ' bhm is overwritten by the INI read, Load_SolutionData runs while it holds those values,
         ' and then the earlier value is put back. The restore has to stay after Load_SolutionData,
         ' or the load would see the old settings instead of the INI ones.
-        With SolutionMethodData.bhm
-            TempBhm = SolutionMethodData.bhm
-            Call Read_INI_AdvancedSolutionParameters(SolutionMethodData.bhm)
+        With SolutionMethodData.SolutionCtrlInfo
+            TempBhm = SolutionMethodData.SolutionCtrlInfo
+            Call Read_INI_AdvancedSolutionParameters(SolutionMethodData.SolutionCtrlInfo)
             Call Load_SolutionData()
-            SolutionMethodData.bhm = TempBhm
+            SolutionMethodData.SolutionCtrlInfo = TempBhm
         End With
         Cursor.Current = Cursors.Default
 
@@ -370,11 +382,11 @@ Partial Class AS_SolutionMethodUC
             If ShowMessage("Setting the current advanced parameters as the default will erase all previous user default settings. Are you sure you want to change the user defaults?", DialogType.YesNo, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then Exit Sub
             Cursor.Current = Cursors.WaitCursor
 
-            solutionDataInfo = SolutionMethodData.bhm
+            solutionDataInfo = SolutionMethodData.SolutionCtrlInfo
             Call TransferSolutionData(SolutionControlDataBlock.All)
             Call SolutionMethodData.TransferDataToExternalObjects(Section.SolutionMethod)
             Call Write_INI_AdvancedSolutionParameters()
-            SolutionMethodData.bhm = solutionDataInfo
+            SolutionMethodData.SolutionCtrlInfo = solutionDataInfo
 
             Cursor.Current = Cursors.Default
         Catch ex As System.Exception

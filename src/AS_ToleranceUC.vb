@@ -83,12 +83,12 @@ Partial Friend Class AS_ToleranceUC
         ' In EXE_Mode a failing step is skipped and the steps after it still run; otherwise errors
         ' propagate to the caller.
         If EXE_Mode Then On Error Resume Next
-        Dim sn = ToleranceData.bhm
+        Dim sn = ToleranceData.SolutionCtrlInfo
         ' The product defaults are written into bhm only so that Load_SolutionData can fill the
         ' controls from it. bhm is then assigned back from sn.
-        LoadSolutionCtrlPrefDefaults(ToleranceData.bhm, False)
+        LoadSolutionCtrlPrefDefaults(ToleranceData.SolutionCtrlInfo, False)
         Load_SolutionData()
-        ToleranceData.bhm = sn
+        ToleranceData.SolutionCtrlInfo = sn
     End Sub
 
     Private Sub BTN_Cancel_Click(eventSender As Object, eventArgs As EventArgs)
@@ -141,11 +141,11 @@ Partial Friend Class AS_ToleranceUC
             ' Order matters here. The controls are first written into bhm, then the Tolerance
             ' section is passed on, and only then are the preferences written to the INI file. bhm
             ' is assigned back from sn afterwards.
-            Dim sn = ToleranceData.bhm
+            Dim sn = ToleranceData.SolutionCtrlInfo
             TransferSolutionData()
             ToleranceData.TransferDataToExternalObjects(AnalysisSetup.Section.Tolerance)
             Write_INI_SolutionPreferences()
-            ToleranceData.bhm = sn
+            ToleranceData.SolutionCtrlInfo = sn
             Cursor.Current = Cursors.Default
         Catch e As Exception
             ' Any error is shown to the user and not rethrown.
@@ -208,7 +208,7 @@ Partial Friend Class AS_ToleranceUC
     ''' </summary>
     Private Sub Load_SolutionData()
 
-        With ToleranceData.bhm
+        With ToleranceData.SolutionCtrlInfo
             Dim RetVal As Boolean
 
             Dim uaa As String
@@ -490,7 +490,7 @@ Partial Friend Class AS_ToleranceUC
 
         Dim RetVal As Boolean
 
-        With ToleranceData.bhm
+        With ToleranceData.SolutionCtrlInfo
 
             'Tolerance type pressure
             .AbsPressure = CSingle(Me.TXT_Pressure_Tolerance_Absolute.Text)
@@ -625,12 +625,12 @@ Partial Friend Class AS_ToleranceUC
         Call CheckINIFile(ReadFlag)
         If ReadFlag = SolutionFileStatusEnum.solutionFileNotSaved Then Exit Sub
         Cursor.Current = Cursors.WaitCursor
-        Dim sn = ToleranceData.bhm
+        Dim sn = ToleranceData.SolutionCtrlInfo
         ' This is the same fill-then-reassign sequence as the product defaults, but it reads from
         ' the INI file.
-        Read_INI_SolutionPreferences(ToleranceData.bhm)
+        Read_INI_SolutionPreferences(ToleranceData.SolutionCtrlInfo)
         Load_SolutionData()
-        ToleranceData.bhm = sn
+        ToleranceData.SolutionCtrlInfo = sn
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 
@@ -843,9 +843,9 @@ Partial Friend Class AS_ToleranceUC
     ''' </summary>
     Private Sub cmData_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles cmData.ItemClicked
         Me.Cursor = Cursors.WaitCursor
-        Dim sn = ToleranceData.bhm
+        Dim sn = ToleranceData.SolutionCtrlInfo
         Load_SolutionData()
-        ToleranceData.bhm = sn
+        ToleranceData.SolutionCtrlInfo = sn
         Me.Cursor = Cursors.Default
     End Sub
 End Class

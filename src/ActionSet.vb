@@ -145,7 +145,7 @@ Friend Class ActionSet
                 For ipipedepjct = 4 To ActionParts.Length - 1
                     With GlobalDeclarations.JctObj(Workspace_Mod.JctIndexFromTag(CommonNumbers.CInteger(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(0), False)))
                         Select Case .JctType
-                            Case JctTypeEnum.jcttypeTank
+                            Case JunctionTypeEnum.TANK
                                 ' The loss type is parsed as Single and then CInt'd, which rounds
                                 ' to the nearest integer with halves going to even.
                                 .JTank.LossType(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CInt(CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(1), False, False))
@@ -153,11 +153,11 @@ Friend Class ActionSet
                                 .JTank.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(3), False, False)
                                 .JTank.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(4), False, False)
                                 .JTank.PipeDepthElev(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(5), False, False)
-                            Case JctTypeEnum.jcttypeBranch
+                            Case JunctionTypeEnum.BRANCH
                                 .JBranch.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(1), False, False)
                                 .JBranch.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(2), False, False)
                                 .JBranch.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(3), False, False)
-                            Case JctTypeEnum.jcttypeAssignedPressure
+                            Case JunctionTypeEnum.PRESSURE_KNOWN
                                 .JPresKnown.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(1), False, False)
                                 .JPresKnown.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(2), False, False)
                                 .JPresKnown.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(3), False, False)
@@ -173,17 +173,17 @@ Friend Class ActionSet
                     Workspace_Mod.PipeChangeEffect(PipeIndex, False)
                     With GlobalDeclarations.JctObj(Workspace_Mod.JctIndexFromTag(CommonNumbers.CInteger(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(1), False)))
                         Select Case .JctType
-                            Case JctTypeEnum.jcttypeTank
+                            Case JunctionTypeEnum.TANK
                                 .JTank.LossType(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CInt(CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(2), False, False))
                                 .JTank.R_D(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(3), False, False)
                                 .JTank.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(4), False, False)
                                 .JTank.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(5), False, False)
                                 .JTank.PipeDepthElev(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(6), False, False)
-                            Case JctTypeEnum.jcttypeBranch
+                            Case JunctionTypeEnum.BRANCH
                                 .JBranch.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(2), False, False)
                                 .JBranch.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(3), False, False)
                                 .JBranch.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(4), False, False)
-                            Case JctTypeEnum.jcttypeAssignedPressure
+                            Case JunctionTypeEnum.PRESSURE_KNOWN
                                 .JPresKnown.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(2), False, False)
                                 .JPresKnown.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(3), False, False)
                                 .JPresKnown.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndex)) = CommonNumbers.CSingle(ActionParts(ipipedepjct).Split(COMPONENT_SEP_TOKEN)(4), False, False)
@@ -239,10 +239,10 @@ Friend Class ActionSet
                     ' Reversing means leaving the group named in field 5 and rejoining the one in
                     ' field 4.
                     If newGroupIndex > 0 Then
-                        ComponentData.WkspGroups.Item(newGroupIndex).RemovePipe(GlobalDeclarations.PipeObj(objIndex).Number, False)
+                        ComponentData.WkspGroups.Group(newGroupIndex).RemovePipe(GlobalDeclarations.PipeObj(objIndex).Number, False)
                     End If
                     If oldGroupIndex > 0 Then
-                        ComponentData.WkspGroups.Item(oldGroupIndex).AddPipe(GlobalDeclarations.PipeObj(objIndex).Number)
+                        ComponentData.WkspGroups.Group(oldGroupIndex).AddPipe(GlobalDeclarations.PipeObj(objIndex).Number)
                     End If
                     Optimization_Mod.ResetLinksFromCustomSizeGroups(True, objIndex, newGroupIndex, oldGroupIndex, False)
 
@@ -265,10 +265,10 @@ Friend Class ActionSet
                     objIndex = Workspace_Mod.JctIndexFromTag(entityTag)
 
                     If newGroupIndex > 0 Then
-                        ComponentData.WkspGroups.Item(newGroupIndex).RemoveJct(GlobalDeclarations.JctObj(objIndex).Number, False)
+                        ComponentData.WkspGroups.Group(newGroupIndex).RemoveJct(GlobalDeclarations.JctObj(objIndex).Number, False)
                     End If
                     If oldGroupIndex > 0 Then
-                        ComponentData.WkspGroups.Item(oldGroupIndex).AddJct(GlobalDeclarations.JctObj(objIndex).Number)
+                        ComponentData.WkspGroups.Group(oldGroupIndex).AddJct(GlobalDeclarations.JctObj(objIndex).Number)
                     End If
 
                     Select Case GroupTypeToUse
@@ -282,7 +282,7 @@ Friend Class ActionSet
                             newObjectCostType = GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance
                     End Select
                     If newGroupIndex > 0 Then
-                        GlobalDeclarations.JctObj(objIndex).SetMaxCostGroup(newObjectCostType, ComponentData.WkspGroups.Item(newGroupIndex).GroupName)
+                        GlobalDeclarations.JctObj(objIndex).SetMaxCostGroup(newObjectCostType, ComponentData.WkspGroups.Group(newGroupIndex).GroupName)
                     Else
                         GlobalDeclarations.JctObj(objIndex).SetMaxCostGroup(newObjectCostType, "None")
                     End If
@@ -341,7 +341,7 @@ Friend Class ActionSet
                     If NewGroupName <> "!!NOCHANGE!!" And NewGroupName <> "**-1**" Then
                         GroupIndex = ComponentData.WkspGroups.GetGroupNameIndex(CommonStrings.AddFluidComma(NewGroupName, True), Group_Cls.grouptypeEnum.grouptypeCommonSize)
                         If GroupIndex > 0 Then
-                            ComponentData.WkspGroups.Item(GroupIndex).AddPipe(GlobalDeclarations.PipeObj(entityIndex).Number)
+                            ComponentData.WkspGroups.Group(GroupIndex).AddPipe(GlobalDeclarations.PipeObj(entityIndex).Number)
                         End If
                         Optimization_Mod.ResetLinksFromCustomSizeGroups(True, entityIndex, -1, GroupIndex, False)
                         Optimization_Mod.UpdateChildScenarioGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize, ComponentData.objtypesEnum.objtypePipe, GlobalDeclarations.PipeObj(entityIndex).Number, -2, GroupIndex)

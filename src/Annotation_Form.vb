@@ -647,7 +647,7 @@ Friend Class Annotation_Form
 
                         If .OwnerForm = ParentFormType Then
 
-                            If Not (.ShowInThisScenario(ParentFormType, ComponentData.ScenarioMgr.CurrentPathName)) Then
+                            If Not (.IsAnnotationInScenario(ParentFormType, ComponentData.ScenarioMgr.CurrentPathName)) Then
 
                                 ComponentData.AnnotationMgr.SwitchAndDeleteAnnotation(ObjIndex, True, True)
 

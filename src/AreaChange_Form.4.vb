@@ -192,7 +192,7 @@ Partial Friend Class AreaChange_Form
         If CurrentJctIndex > 0 Then
             'Associate Design Alerts - check the checkboxes if an association exists
             For DA_Index = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                DA_ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlerts(DA_Index))
+                DA_ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(DA_Index))
                 ' -1 means the stored alert is no longer in the list, so it is left unchecked.
                 If DA_ListIndex >= 0 Then LST_DesignAlerts.SetItemChecked(DA_ListIndex, True)
             Next

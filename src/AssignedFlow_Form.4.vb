@@ -68,7 +68,7 @@ Partial Friend Class AssignedFlow_Form
                 End Select
                 ' Flow text is set only if the stored units were found in the combo; otherwise it
                 ' stays blank.
-                TempBln = CMB_FlowUnits.Change_ComboBox_ListIndex(.FlowUnits)
+                TempBln = Change_ComboBox_ListIndex(CMB_FlowUnits, .FlowUnits)
                 If TempBln Then TXT_Flow.Text = ToSTR(.Flow)
                 ' The slurry flow type is loaded only in settling slurry mode.
                 If SlurryMode() = slurrymodeEnum.slurrymodeSettling Then CMB_FlowTypeSlurry.SelectedIndex = .SlurryFlowType    '2011080969
@@ -114,7 +114,7 @@ Partial Friend Class AssignedFlow_Form
                         Next
                         TempTransientDataSet = Nothing
 
-                        CHK_RepeatTransient_FirstTransient.SetCheckBox(FormJctObj.JFlowKnown.RepeatTransient(DatasetNum))
+                        SetCheckBox(CHK_RepeatTransient_FirstTransient, FormJctObj.JFlowKnown.RepeatTransient(DatasetNum))
 
                     Case 1 'Second transient dataset
 
@@ -142,7 +142,7 @@ Partial Friend Class AssignedFlow_Form
                         Next
                         TempTransientDataSet = Nothing
 
-                        CHK_RepeatTransient_SecondTransient.SetCheckBox(FormJctObj.JFlowKnown.RepeatTransient(DatasetNum))
+                        SetCheckBox(CHK_RepeatTransient_SecondTransient, FormJctObj.JFlowKnown.RepeatTransient(DatasetNum))
 
                 End Select
 
@@ -201,7 +201,7 @@ Partial Friend Class AssignedFlow_Form
                                 End If
                                 ' The value text is filled only when its units could be selected,
                                 ' so a number never shows against the wrong unit.
-                                TempBln = CMB_EventValueUnits_FirstEvent.Change_ComboBox_ListIndex(.EventValueUnits(EventNum))
+                                TempBln = Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(EventNum))
                                 If TempBln Then TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(EventNum))
                                 EventPntr = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(EventNum))
                                 If EventPntr >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = EventPntr
@@ -231,7 +231,7 @@ Partial Friend Class AssignedFlow_Form
                                 ElseIf EventPntr >= 0 Then
                                     CMB_EventOperator_SecondEvent.SelectedIndex = EventPntr
                                 End If
-                                TempBln = CMB_EventValueUnits_SecondEvent.Change_ComboBox_ListIndex(.EventValueUnits(EventNum))
+                                TempBln = Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(EventNum))
                                 If TempBln Then TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(EventNum))
                                 EventPntr = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(EventNum))
                                 If EventPntr >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = EventPntr
@@ -271,11 +271,11 @@ Partial Friend Class AssignedFlow_Form
                 If UnitsExist(.TemperatureUnits) Then
                     ' Temperature text follows the same rule: it is blank unless its units are
                     ' selectable.
-                    TempBln = CMB_TemperatureUnits.Change_ComboBox_ListIndex(.TemperatureUnits)
+                    TempBln = Change_ComboBox_ListIndex(CMB_TemperatureUnits, .TemperatureUnits)
                     If TempBln Then TXT_Temperature.Text = ToSTR(.Temperature)
                 End If
                 '31343
-                If Not EmptyString(.FluidName) Then TempBln = CMB_Fluid.Change_ComboBox_ListIndex(.FluidName)
+                If Not EmptyString(.FluidName) Then TempBln = Change_ComboBox_ListIndex(CMB_Fluid, .FluidName)
             End If
 
         End With
@@ -288,7 +288,7 @@ Partial Friend Class AssignedFlow_Form
             ' one-element array.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For DesAlertNum = 1 To .NumDesignAlerts
-                SaveDAIDs(DesAlertNum) = .DesignAlertID(DesAlertNum)
+                SaveDAIDs(DesAlertNum) = .DesignAlertSetID(DesAlertNum)
             Next DesAlertNum
 
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1)
@@ -296,7 +296,7 @@ Partial Friend Class AssignedFlow_Form
                 ' Only alerts of version 2 or higher get their checkbox ticked.
                 If .DesignAlertVersion(DesAlertNum) >= 2 Then ' only evaluate versions 2 and up (CheckBoxes)
                     ' Alert IDs not present in the list return a negative index and are skipped.
-                    ItemCounter = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(DesAlertNum))
+                    ItemCounter = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(DesAlertNum))
                     If ItemCounter >= 0 Then LST_DesignAlerts.SetItemChecked(ItemCounter, True)
                 End If
             Next DesAlertNum

@@ -38,7 +38,7 @@ Partial Friend Class AssignedPressure_Form
                         ' the grid.
                         If GRD_TransientData_FirstTransient.TextMatrix(1, 2) = "Undefined" Then GRD_TransientData_FirstTransient.TextMatrix(1, 2) = ""
                         If GRD_TransientData_FirstTransient.TextMatrix(1, 3) = "Undefined" Then GRD_TransientData_FirstTransient.TextMatrix(1, 3) = ""
-                        .Item(TransientCount).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1, 0)
+                        .TransientData(TransientCount).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1, 0)
                         ' CBool of a CheckState: Unchecked (0) gives False, Checked (1) and
                         ' Indeterminate (2) both give True.
                         .RepeatTransient(TransientCount) = CBool(CHK_RepeatTransient_FirstTransient.CheckState)
@@ -46,7 +46,7 @@ Partial Friend Class AssignedPressure_Form
                     Case 1
                         If GRD_TransientData_SecondTransient.TextMatrix(1, 2) = "Undefined" Then GRD_TransientData_SecondTransient.TextMatrix(1, 2) = ""
                         If GRD_TransientData_SecondTransient.TextMatrix(1, 3) = "Undefined" Then GRD_TransientData_SecondTransient.TextMatrix(1, 3) = ""
-                        .Item(TransientCount).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1, 0)
+                        .TransientData(TransientCount).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1, 0)
                         .RepeatTransient(TransientCount) = CBool(CHK_RepeatTransient_SecondTransient.CheckState)
 
                 End Select
@@ -77,16 +77,16 @@ Partial Friend Class AssignedPressure_Form
             If .PctDependentValues = PressJctDepValuesEnum.PressJctAbsoluteValues Then
                 ' The unit test above reads PctDependentValues as just set, so the option reads
                 ' must come first. Absolute values use the form's pressure and temperature units.
-                .Item(0).YUnits(XY_ValueEnum.XY_YValue1) = CMB_PressureUnits.Text
-                .Item(1).YUnits(XY_ValueEnum.XY_YValue1) = CMB_PressureUnits.Text
-                .Item(0).YUnits(XY_ValueEnum.XY_YValue2) = CMB_TemperatureUnits.Text
-                .Item(1).YUnits(XY_ValueEnum.XY_YValue2) = CMB_TemperatureUnits.Text
+                .TransientData(0).YUnits(XY_ValueEnum.XY_YValue1) = CMB_PressureUnits.Text
+                .TransientData(1).YUnits(XY_ValueEnum.XY_YValue1) = CMB_PressureUnits.Text
+                .TransientData(0).YUnits(XY_ValueEnum.XY_YValue2) = CMB_TemperatureUnits.Text
+                .TransientData(1).YUnits(XY_ValueEnum.XY_YValue2) = CMB_TemperatureUnits.Text
             Else
                 ' Relative values are stored in percent for both Y columns of both tables.
-                .Item(0).YUnits(XY_ValueEnum.XY_YValue1) = "Percent"
-                .Item(1).YUnits(XY_ValueEnum.XY_YValue1) = "Percent"
-                .Item(0).YUnits(XY_ValueEnum.XY_YValue2) = "Percent"
-                .Item(1).YUnits(XY_ValueEnum.XY_YValue2) = "Percent"
+                .TransientData(0).YUnits(XY_ValueEnum.XY_YValue1) = "Percent"
+                .TransientData(1).YUnits(XY_ValueEnum.XY_YValue1) = "Percent"
+                .TransientData(0).YUnits(XY_ValueEnum.XY_YValue2) = "Percent"
+                .TransientData(1).YUnits(XY_ValueEnum.XY_YValue2) = "Percent"
             End If
 
             'parameter grid
@@ -181,7 +181,7 @@ Partial Friend Class AssignedPressure_Form
                 If .TransientSpecialCondition > 0 Then
                     ' A positive special condition is reset to 0 only when both transient tables
                     ' hold no points.
-                    If .Item(0).NumDataPoints = 0 And .Item(1).NumDataPoints = 0 Then
+                    If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then
                         'clear transient data if one does not occur under special conditions
                         .TransientSpecialCondition = 0
                     End If

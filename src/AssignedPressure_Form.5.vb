@@ -384,7 +384,7 @@ Partial Friend Class AssignedPressure_Form
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlerts(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next i
 
             ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -392,7 +392,7 @@ Partial Friend Class AssignedPressure_Form
                 ' Only alerts with version 2 or higher are checked in the list. Every alert is
                 ' still copied into SaveDAIDs above.
                 If .DesignAlertVersion(i) >= 2 Then
-                    Ndx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlerts(i))
+                    Ndx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     If Ndx >= 0 Then
                         LST_DesignAlerts.SetItemChecked(Ndx, True)
                     End If

@@ -18,7 +18,7 @@ Partial Friend Class AssignedPressure_Form
         ' still refreshed.
         If CurrentJctIndex <= 0 Then GoTo jump
         For index2 = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-            index1 = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DAIndex(index2))
+            index1 = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(index2))
             ' An index below 0 means the junction's alert is no longer in the list, so it is
             ' skipped.
             If index1 >= 0 Then LST_DesignAlerts.SetItemChecked(index1, True)

@@ -517,7 +517,7 @@ Friend Class BatchManager_Form
                 GlobalDeclarations.BatchRunTypeSelected = BatchRunTypeEnum.AutomaticVariation Then
 
                 FormGlobalMesssage = New Cancel_Form
-                FormGlobalMesssage.ShowGenericMessage(AFTAppName, "Reloading ORIGINAL scenario. Please wait.")
+                FormGlobalMesssage.ShowGenericMessage(AFTAppName, "Reloading ORIGINAL scenario. Please wait.", False)
                 FormGlobalMesssage.Show()
                 ' This lets the wait message paint before the scenario load blocks the UI thread.
                 System.Windows.Forms.Application.DoEvents()

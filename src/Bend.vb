@@ -438,14 +438,14 @@ Friend Class Bend
                     ' together with the data that belongs to it.
                     Case jctelbowlistItems.jctelbowlistElbowType, _
                          jctelbowlistItems.jctelbowlistRD           'type and r/D are related
-                        If LocalElbow.ElbowType = elbowtypeEquivLength Then
+                        If LocalElbow.ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                             Me.ElbowType = LocalElbow.ElbowType
                             Me.EquivLengthLossType = LocalElbow.EquivLengthLossType
                             Me.EquivLengthUnits = LocalElbow.EquivLengthUnits
                             ' Tabulated equivalent lengths depend on the upstream pipe's reduced
                             ' solver diameter, passed in inches; a 0.5 ft ID is passed as 6.
                             PipeIndex = JctObj(ParentJctIndex).GetUpstreamPipeIndex(False)
-                            If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUserLossMethod Then
+                            If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUser Then
                                 Me.mvarUserLossValue = LocalElbow.mvarUserLossValue
                                 Me.mvarUserLossValue2 = LocalElbow.mvarUserLossValue
                             Else
@@ -617,7 +617,7 @@ Friend Class Bend
         'add complex junction type info
         HeaderOK = AddCheckBoxGridHeaderSection(GEGrid, "Bend Model", 0, 0, False, False)
         Select Case ElbowType
-            Case elbowtypeSmooth
+            Case elbowTypeEnum.elbowTypeSmooth
                 ' The literal codes passed to AddCheckBoxGridRow are the jctelbowlistItems values;
                 ' CopyJctTypeDataFromGrid relies on them matching.
                 OK = AddCheckBoxGridRow(GEGrid, "Bend Type", "Smooth Bend", 0, 102, "", False, "")
@@ -625,13 +625,13 @@ Friend Class Bend
                 If R_D > 0 Then OK = AddCheckBoxGridRow(GEGrid, "r/D", ToSTR(R_D), 0, 103, "", False, "")
             Case elbowtypeKnee
                 OK = AddCheckBoxGridRow(GEGrid, "Bend Type", "Knee, Threaded", 0, 102, "", False, "")
-            Case elbowtypeMitre
+            Case elbowTypeEnum.elbowTypeMitre
                 OK = AddCheckBoxGridRow(GEGrid, "Bend Type", "Mitre", 0, 102, "", False, "")
             Case elbowtypeCustom
                 OK = AddCheckBoxGridRow(GEGrid, "Bend Type", "User Specified", 0, 102, "", False, "")
             Case elbowtypeGeneral3K
                 OK = AddCheckBoxGridRow(GEGrid, "Bend Type", "3-K (Darby)", 0, 102, "", False, "")
-            Case elbowtypeEquivLength
+            Case elbowTypeEnum.elbowTypeEquivLength
                 If mvarUserLossValue = LOSS_VALUE_UNDEFINED Then
                     OK = AddCheckBoxGridRow(GEGrid, "Bend Type", "Equivalent Length, " & EquivLengthLossTypeText_Elbows(Me.EquivLengthLossType), 0, 102, "", False, "")
                 Else
@@ -640,7 +640,7 @@ Friend Class Bend
         End Select
 
         ' 3-K and equivalent-length bends do not use the angle, so no angle row is added for them.
-        If ElbowType <> elbowtypeGeneral3K And ElbowType <> elbowtypeEquivLength Then
+        If ElbowType <> elbowtypeGeneral3K And ElbowType <> elbowTypeEnum.elbowTypeEquivLength Then
             OK = AddCheckBoxGridRow(GEGrid, "Angle", ToSTR(Angle), 0, 104, "", False, "")               'angle
         End If
         If ElbowType = elbowtypeCustom Then
@@ -995,7 +995,7 @@ Friend Class Bend
             ' LOSS_VALUE_MIL marker, and the table bounds prepared by SetupMillerKData are used
             ' instead. JctPropertiesOK accepts this marker as defined, and the model-data column
             ' shows func(Re) for it.
-            If Me.ElbowType = elbowtypeSmooth And Me.R_D < 1 And Me.R_D >= 0.5 Then
+            If Me.ElbowType = elbowTypeEnum.elbowTypeSmooth And Me.R_D < 1 And Me.R_D >= 0.5 Then
                 'Miller bend uses the special k factor graph
                 Select Case DiameterChangeType
                     Case diaChangeEnum.diaInput, diaChangeEnum.diaInputReduced
@@ -1003,7 +1003,7 @@ Friend Class Bend
                     Case diaChangeEnum.diaSolver, diaChangeEnum.diaSolverReduced
                         mvarSolverLossValue = LOSS_VALUE_MIL
                 End Select
-            ElseIf Me.ElbowType = elbowtypeSmooth Or Me.ElbowType = elbowtypeKnee Or Me.ElbowType = elbowtypeMitre Then
+            ElseIf Me.ElbowType = elbowTypeEnum.elbowTypeSmooth Or Me.ElbowType = elbowtypeKnee Or Me.ElbowType = elbowTypeEnum.elbowTypeMitre Then
                 ' Calculated bend types need a positive equivalent diameter; when there is none,
                 ' the Else branch below zeroes the loss.
                 If LocalBaseArea > 0 Then
@@ -1013,8 +1013,8 @@ Friend Class Bend
                         Case diaChangeEnum.diaSolver, diaChangeEnum.diaSolverReduced
                             Me.mvarSolverLossValue = CalcBend_K(Me.ElbowType, LocalBaseArea, Me.Angle, Me.R_D, areaRatio)
                     End Select
-                ElseIf Me.ElbowType = elbowtypeEquivLength Then
-                    If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUserLossMethod Then
+                ElseIf Me.ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
+                    If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUser Then
                         'nothing to change here
                     Else
                         Dim PipeIndex As Integer
@@ -1290,11 +1290,11 @@ Friend Class Bend
 
         ' Miller bounds are needed only for smooth bends with 0.5 <= r/D < 1, the range that
         ' UpdateLossFactor marks with LOSS_VALUE_MIL.
-        If ElbowType = elbowtypeSmooth And R_D < 1 And R_D >= 0.5 Then
+        If ElbowType = elbowTypeEnum.elbowTypeSmooth And R_D < 1 And R_D >= 0.5 Then
             SetupMillerKData()
         End If
 
-        If ElbowType = elbowtypeEquivLength Then
+        If ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
             ' EquivLengthSolver is the adjusted length in feet; for example, 10 meters gives about
             ' 32.81 ft.
             Me.EquivLengthSolver = Me.mvarUserLossValue2 * Convert_To_Feet(Me.EquivLengthUnits)
@@ -1303,11 +1303,11 @@ Friend Class Bend
         Dim UnusedConversion As Single = 0
         Dim UnusedLocalConversion As Single = 0
 
-        If ElbowType = elbowtypeEquivLength Then
+        If ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
             ' The upstream pipe index is used directly, so an equivalent-length bend needs an
             ' upstream pipe before this runs.
             Dim PipeIndex As Integer = JctObj(ParentJctIndex).GetUpstreamPipeIndex(False)
-            If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUserLossMethod Then
+            If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUser Then
                 Me.EquivLengthSolver = Me.mvarUserLossValue2 * Convert_To_Feet(Me.EquivLengthUnits)
             Else
                 If PipeObj(PipeIndex).RoughnessType = roughnessTypeScaleOnly Then
@@ -1516,10 +1516,10 @@ Friend Class Bend
         If EXE_Mode Then On Error Resume Next
         Select Case ParamNum
             Case JctTypeElbowTypeSlot
-                If ElbowType = elbowtypeSmooth Then
+                If ElbowType = elbowTypeEnum.elbowTypeSmooth Then
                     ClipSB.Append(vbTab & "Smooth Bend")
                 Else
-                    If ElbowType = elbowtypeMitre Then
+                    If ElbowType = elbowTypeEnum.elbowTypeMitre Then
                         ClipSB.Append(vbTab & "Mitre Bend")
                     Else
                         If ElbowType = elbowtypeCustom Then
@@ -1531,7 +1531,7 @@ Friend Class Bend
                                 If ElbowType = elbowtypeGeneral3K Then
                                     ClipSB.Append(vbTab & "3-K (Darby)")
                                 Else
-                                    If ElbowType = elbowtypeEquivLength Then
+                                    If ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                                         ClipSB.Append(vbTab & "Equivalent Length")
                                     End If
                                 End If
@@ -1551,7 +1551,7 @@ Friend Class Bend
 
 
             Case JctTypeR_DSlot
-                If ElbowType = elbowtypeSmooth And R_D > 0 Then
+                If ElbowType = elbowTypeEnum.elbowTypeSmooth And R_D > 0 Then
                     ClipSB.Append(vbTab & ToSTR(R_D))
                 Else
                     ClipSB.Append(vbTab)
@@ -1567,7 +1567,7 @@ Friend Class Bend
 
 
             Case GeneralEquivLengthLossTypeSlot
-                If ElbowType = elbowtypeEquivLength Then
+                If ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                     ClipSB.Append(vbTab & EquivLengthLossTypeText_Elbows(Me.EquivLengthLossType))
                 Else
                     ClipSB.Append(vbTab & GetSpecialOutputTextNA())
@@ -1588,7 +1588,7 @@ Friend Class Bend
                 Else
                     ' Miller-range smooth bends hold a marker rather than a K, so func(Re) is
                     ' shown.
-                    If ElbowType = elbowtypeSmooth And R_D < 1 And R_D >= 0.5 Then
+                    If ElbowType = elbowTypeEnum.elbowTypeSmooth And R_D < 1 And R_D >= 0.5 Then
                         ClipSB.Append(vbTab & "func(Re)")
                     Else
                         If mvarUserLossValue >= 0 Then
@@ -1627,8 +1627,8 @@ Friend Class Bend
 
 
             Case LossMethodEquivalentLengthModifiedSlot
-                If Me.ElbowType = elbowtypeEquivLength Then
-                    If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUserLossMethod Then
+                If Me.ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
+                    If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUser Then
                         ClipSB.Append(vbTab & GetSpecialOutputTextNA())
                     Else
                         If mvarUserLossValue2 >= 0 Then
@@ -1643,7 +1643,7 @@ Friend Class Bend
 
 
             Case LossMethodEquivalentLengthUnitsSlot
-                If Me.ElbowType = elbowtypeEquivLength Then
+                If Me.ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                     If Me.EquivLengthUnits = "None" Then
                         ClipSB.Append(vbTab & "Undefined")
                     Else
@@ -1721,10 +1721,10 @@ Friend Class Bend
 
         Select Case ModelDataID
             Case JctTypeElbowTypeSlot
-                If Me.ElbowType = elbowtypeSmooth Then
+                If Me.ElbowType = elbowTypeEnum.elbowTypeSmooth Then
                     GetMDParameterValue = "Smooth Bend"
                 Else
-                    If Me.ElbowType = elbowtypeMitre Then
+                    If Me.ElbowType = elbowTypeEnum.elbowTypeMitre Then
                         GetMDParameterValue = "Mitre Bend"
                     Else
                         If Me.ElbowType = elbowtypeCustom Then
@@ -1736,7 +1736,7 @@ Friend Class Bend
                                 If Me.ElbowType = elbowtypeGeneral3K Then
                                     GetMDParameterValue = "3-K (Darby)"
                                 Else
-                                    If Me.ElbowType = elbowtypeEquivLength Then
+                                    If Me.ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                                         GetMDParameterValue = "Equivalent Length"
                                     End If
                                 End If
@@ -1753,7 +1753,7 @@ Friend Class Bend
                 End If
 
             Case JctTypeR_DSlot
-                If Me.ElbowType = elbowtypeSmooth And Me.R_D > 0 Then
+                If Me.ElbowType = elbowTypeEnum.elbowTypeSmooth And Me.R_D > 0 Then
                     GetMDParameterValue = ToSTR(Me.R_D)
                 Else
                     GetMDParameterValue = "N/A"
@@ -1767,7 +1767,7 @@ Friend Class Bend
                 End If
 
             Case GeneralEquivLengthLossTypeSlot
-                If Me.ElbowType = elbowtypeEquivLength Then
+                If Me.ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                     GetMDParameterValue = EquivLengthLossTypeText_Elbows(Me.EquivLengthLossType)
                 Else
                     GetMDParameterValue = GetSpecialOutputTextNA()
@@ -1818,8 +1818,8 @@ Friend Class Bend
                 End If
 
             Case LossMethodEquivalentLengthModifiedSlot
-                If Me.ElbowType = elbowtypeEquivLength Then
-                    If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUserLossMethod Then
+                If Me.ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
+                    If Me.EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUser Then
                         GetMDParameterValue = GetSpecialOutputTextNA()
                     Else
                         If Me.mvarUserLossValue2 >= 0 Then
@@ -1833,7 +1833,7 @@ Friend Class Bend
                 End If
 
             Case LossMethodEquivalentLengthUnitsSlot
-                If Me.ElbowType = elbowtypeEquivLength Then
+                If Me.ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                     If Me.EquivLengthUnits = "None" Then
                         GetMDParameterValue = "Undefined"
                     Else
@@ -2237,7 +2237,7 @@ Friend Class Bend
         ' Unless GetAppNumber("") is 1, 3-K and equivalent-length bends are turned into custom
         ' bends with all three loss values undefined.
         If Not GetAppNumber("") = 1 Then
-            If ElbowType = elbowtypeGeneral3K Or ElbowType = elbowtypeEquivLength Then
+            If ElbowType = elbowtypeGeneral3K Or ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                 ElbowType = elbowtypeCustom
                 mvarUserLossValue = LOSS_VALUE_UNDEFINED
                 mvarUserLossValue2 = LOSS_VALUE_UNDEFINED
@@ -2279,7 +2279,7 @@ Friend Class Bend
         MaxNumPipes = mvarMaxNumPipes
         SpcCond = SPCL_COND_NONE
 
-        ElbowType = elbowtypeSmooth             'default to smooth bend when element is created
+        ElbowType = elbowTypeEnum.elbowTypeSmooth             'default to smooth bend when element is created
         R_D = -1                                'value is unknown
         Angle = 90                              'default to 90 deg. elbow
         mvarUserLossValue = LOSS_VALUE_UNDEFINED            'Loss value set by user
@@ -2441,7 +2441,7 @@ Friend Class Bend
 
         'create text line and put in return string
         Select Case ElbowType
-            Case elbowtypeSmooth
+            Case elbowTypeEnum.elbowTypeSmooth
                 PopUpStr(ReturnedLineNumber) = PopUpStr(ReturnedLineNumber) & "Smooth Bend"
                 If R_D > 0 Then
                     'add r/D entry
@@ -2451,13 +2451,13 @@ Friend Class Bend
                 End If
             Case elbowtypeKnee
                 PopUpStr(ReturnedLineNumber) = PopUpStr(ReturnedLineNumber) & "Knee, Threaded"
-            Case elbowtypeMitre
+            Case elbowTypeEnum.elbowTypeMitre
                 PopUpStr(ReturnedLineNumber) = PopUpStr(ReturnedLineNumber) & "Mitre"
             Case elbowtypeCustom
                 PopUpStr(ReturnedLineNumber) = PopUpStr(ReturnedLineNumber) & "User Specified"
             Case elbowtypeGeneral3K
                 PopUpStr(ReturnedLineNumber) = PopUpStr(ReturnedLineNumber) & "3-K (Darby)"
-            Case elbowtypeEquivLength
+            Case elbowTypeEnum.elbowTypeEquivLength
                 PopUpStr(ReturnedLineNumber) = PopUpStr(ReturnedLineNumber) & "Equivalent Length"
             Case Else
                 PopUpStr(ReturnedLineNumber) = PopUpStr(ReturnedLineNumber) & "User Specified"
@@ -2506,7 +2506,7 @@ Friend Class Bend
                 PopUpSortFlag(ReturnedLineNumber) = JctTypeKdSlot
                 PopUpStr(ReturnedLineNumber) = "Kd= " & KSi2
             End If
-        ElseIf ElbowType = elbowtypeEquivLength Then
+        ElseIf ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
             ReturnedLineNumber = ReturnedLineNumber + 1
             PopUpSortFlag(ReturnedLineNumber) = GeneralEquivLengthLossTypeSlot                              'identify line as a property
             PopUpStr(ReturnedLineNumber) = "Equiv. Length Loss Type= " & EquivLengthLossTypeText_Elbows(Me.EquivLengthLossType) 'add loss type
@@ -2769,7 +2769,7 @@ Friend Class Bend
                 mvarPropDefStatus(mvarNumPropDefs) = PROPERTY_DEFINED
             End If
 
-        ElseIf ElbowType = elbowtypeEquivLength And EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUserLossMethod Then
+        ElseIf ElbowType = elbowTypeEnum.elbowTypeEquivLength And EquivLengthLossType = equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUser Then
             mvarNumPropDefs = mvarNumPropDefs + 1
             mvarPropDefString(mvarNumPropDefs) = "Equivalent Length"
             ' A user-method equivalent length also needs units other than "None".
@@ -2792,7 +2792,7 @@ Friend Class Bend
             End If
         End If
 
-        If ElbowType = elbowtypeSmooth Then
+        If ElbowType = elbowTypeEnum.elbowTypeSmooth Then
             mvarNumPropDefs = mvarNumPropDefs + 1
             mvarPropDefString(mvarNumPropDefs) = "r/D"
             ' The default r/D of -1 fails this check.

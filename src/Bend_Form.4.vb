@@ -422,7 +422,7 @@ Partial Class Bend_Form
 			NumSaveDAIDs = .NumDesignAlerts
 			ReDim SaveDAIDs(NumSaveDAIDs)
 			For Row = 1 To .NumDesignAlerts
-				SaveDAIDs(Row) = .DesignAlertID(Row)
+				SaveDAIDs(Row) = .DesignAlertSetID(Row)
 			Next Row
 
 			'load design alert list here
@@ -431,7 +431,7 @@ Partial Class Bend_Form
 			For Row = 1 To .NumDesignAlerts
 				' Only alerts with version 2 or higher are checked in the list.
 				If .DesignAlertVersion(Row) >= 2 Then
-					ControlIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(Row))
+					ControlIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Row))
 					If ControlIndex >= 0 Then
 						LST_DesignAlerts.SetItemChecked(ControlIndex, True)
 					End If

@@ -312,11 +312,11 @@ Partial Friend Class Branch_Form
 				Select Case z
 					Case 0
 						.ClearAllTransientData(z, False)
-						.Item(z).TransferDataFromGrid(Me.GRD_TransientData_FirstTransient, 1, 1, 1, 0)
+						.TransientData(z).TransferDataFromGrid(Me.GRD_TransientData_FirstTransient, 1, 1, 1, 0)
 						.RepeatTransient(z) = CBool(Me.CHK_RepeatTransient_FirstTransient.CheckState)
 					Case 1
 						.ClearAllTransientData(z, False)
-						.Item(z).TransferDataFromGrid(Me.GRD_TransientData_SecondTransient, 1, 1, 1, 0)
+						.TransientData(z).TransferDataFromGrid(Me.GRD_TransientData_SecondTransient, 1, 1, 1, 0)
 						.RepeatTransient(z) = CBool(Me.CHK_RepeatTransient_SecondTransient.CheckState)
 				End Select
 			Next z
@@ -345,11 +345,11 @@ Partial Friend Class Branch_Form
 				Else
 					TempXUnitsString = Me.CMB_FlowUnits.Text
 				End If
-				.Item(0).YUnits(1) = TempXUnitsString
-				.Item(1).YUnits(1) = TempXUnitsString
+				.TransientData(0).YUnits(1) = TempXUnitsString
+				.TransientData(1).YUnits(1) = TempXUnitsString
 			Else
-				.Item(0).YUnits(1) = "Percent"
-				.Item(1).YUnits(1) = "Percent"
+				.TransientData(0).YUnits(1) = "Percent"
+				.TransientData(1).YUnits(1) = "Percent"
 			End If
 
 
@@ -429,7 +429,7 @@ Partial Friend Class Branch_Form
 					' Outside global edit, a special condition is cleared once both transient
 					' tables are empty. Global edit leaves it as it was.
 					If .TransientSpecialCondition > 0 Then
-						If .Item(0).NumDataPoints = 0 And .Item(1).NumDataPoints = 0 Then .TransientSpecialCondition = 0
+						If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then .TransientSpecialCondition = 0
 					End If
 			End Select
 

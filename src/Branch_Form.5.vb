@@ -373,7 +373,7 @@ Partial Friend Class Branch_Form
             ' keeps the alert IDs as they were at load time.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlertID(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next i
 
             ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -382,7 +382,7 @@ Partial Friend Class Branch_Form
                 ' Only version 2 and later alerts are checked in the list. Older ones stay in
                 ' SaveDAIDs but appear unchecked, and so do IDs that are not in the list.
                 If .DesignAlertVersion(i) >= 2 Then
-                    Ndx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(i))
+                    Ndx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     If Ndx >= 0 Then
                         LST_DesignAlerts.SetItemChecked(Ndx, True)
                     End If

@@ -473,7 +473,7 @@ Partial Friend Class Branch_Form
         TAB_Event.Visible = False
         TAB_TransientData_SecondTransient.TabVisible = False
         TAB_TransientData_FirstTransient.Text = "Transient"
-        PreviousType = GlobalDeclarations.junctionTransientTypeEnum.jctTimeTransient
+        PreviousType = TRANS_INIT_TIME
         If (HighlightOn <> GlobalDeclarations.TriStateConstants.TriFalse) Then ToggleHighlightTwice()
 
     End Sub
@@ -481,11 +481,11 @@ Partial Friend Class Branch_Form
     Private Sub OPT_StartTransient_Single_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_StartTransient_Single.CheckedChanged
 
         ' Re-selecting the current mode does nothing, so entered event data is not reset.
-        If (PreviousType <> GlobalDeclarations.junctionTransientTypeEnum.jctSingleEventTransient) Then
+        If (PreviousType <> TRANS_INIT_SINGLE_EVENT) Then
 
             ' The first event frame is rebuilt only when coming from a time transient. Switching
             ' between event modes keeps the events already entered.
-            If (PreviousType = GlobalDeclarations.junctionTransientTypeEnum.jctTimeTransient) Then
+            If (PreviousType = TRANS_INIT_TIME) Then
                 HideAllControlsinFrame(Me, FRM_EventTab_FirstEvent)
                 LoadEventsinCombo(CMB_EventParameter_FirstEvent)
                 FRM_EventTab_FirstEvent.Visible = True
@@ -501,7 +501,7 @@ Partial Friend Class Branch_Form
             TAB_Event_FirstEvent.Text = "Event"
 
             TAB_Event.Visible = True
-            PreviousType = GlobalDeclarations.junctionTransientTypeEnum.jctSingleEventTransient
+            PreviousType = TRANS_INIT_SINGLE_EVENT
             If (HighlightOn <> GlobalDeclarations.TriStateConstants.TriFalse) Then ToggleHighlightTwice()
         End If
 
@@ -509,9 +509,9 @@ Partial Friend Class Branch_Form
 
     Private Sub OPT_StartTransient_DualCyclic_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_StartTransient_DualCyclic.CheckedChanged
 
-        If (PreviousType <> GlobalDeclarations.junctionTransientTypeEnum.jctTwoEventsDualCyclicTransient) Then
+        If (PreviousType <> TRANS_INIT_CYCLIC_DUAL) Then
 
-            If (PreviousType = GlobalDeclarations.junctionTransientTypeEnum.jctTimeTransient) Then
+            If (PreviousType = TRANS_INIT_TIME) Then
                 HideAllControlsinFrame(Me, FRM_EventTab_FirstEvent)
                 LoadEventsinCombo(CMB_EventParameter_FirstEvent)
                 FRM_EventTab_FirstEvent.Visible = True
@@ -522,7 +522,7 @@ Partial Friend Class Branch_Form
             ' This comparison treats every value up to jctSingleEventTransient as a mode without a
             ' second event. The enum order must keep both dual modes above it, or the second event
             ' frame will not be reset.
-            If (PreviousType <= GlobalDeclarations.junctionTransientTypeEnum.jctSingleEventTransient) Then
+            If (PreviousType <= TRANS_INIT_SINGLE_EVENT) Then
                 HideAllControlsinFrame(Me, FRM_EventTab_SecondEvent)
                 LoadEventsinCombo(CMB_EventParameter_SecondEvent)
                 FRM_EventTab_SecondEvent.Visible = True
@@ -546,15 +546,15 @@ Partial Friend Class Branch_Form
 
         ' This assignment and the highlight refresh sit outside the If, so they run even when the
         ' mode did not change. The single-event handler does both only on a real change.
-        PreviousType = GlobalDeclarations.junctionTransientTypeEnum.jctTwoEventsDualCyclicTransient
+        PreviousType = TRANS_INIT_CYCLIC_DUAL
         If (HighlightOn <> GlobalDeclarations.TriStateConstants.TriFalse) Then ToggleHighlightTwice()
 
     End Sub
     Private Sub OPT_StartTransient_DualSequential_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_StartTransient_DualSequential.CheckedChanged
 
-        If (PreviousType <> GlobalDeclarations.junctionTransientTypeEnum.jctTwoEventsDualSequentialTransient) Then
+        If (PreviousType <> TRANS_INIT_SEQUENTIAL_DUAL) Then
 
-            If (PreviousType = GlobalDeclarations.junctionTransientTypeEnum.jctTimeTransient) Then
+            If (PreviousType = TRANS_INIT_TIME) Then
                 HideAllControlsinFrame(Me, FRM_EventTab_FirstEvent)
                 LoadEventsinCombo(CMB_EventParameter_FirstEvent)
                 FRM_EventTab_FirstEvent.Visible = True
@@ -562,7 +562,7 @@ Partial Friend Class Branch_Form
                 LBL_EventParameter_FirstEvent.Visible = True
             End If
 
-            If (PreviousType <= GlobalDeclarations.junctionTransientTypeEnum.jctSingleEventTransient) Then
+            If (PreviousType <= TRANS_INIT_SINGLE_EVENT) Then
                 HideAllControlsinFrame(Me, FRM_EventTab_SecondEvent)
                 LoadEventsinCombo(CMB_EventParameter_SecondEvent)
                 FRM_EventTab_SecondEvent.Visible = True
@@ -586,7 +586,7 @@ Partial Friend Class Branch_Form
 
         End If
 
-        PreviousType = GlobalDeclarations.junctionTransientTypeEnum.jctTwoEventsDualSequentialTransient
+        PreviousType = TRANS_INIT_SEQUENTIAL_DUAL
         If (HighlightOn <> GlobalDeclarations.TriStateConstants.TriFalse) Then ToggleHighlightTwice()
 
     End Sub

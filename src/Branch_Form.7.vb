@@ -178,7 +178,7 @@ Partial Friend Class Branch_Form
         ' junction is also 1-based.
         If CurrentJctIndex > 0 Then
             For J = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                lCurrentDA = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlert(J))
+                lCurrentDA = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(J))
                 If lCurrentDA >= 0 Then
                     LST_DesignAlerts.SetItemChecked(lCurrentDA, True)
                 End If

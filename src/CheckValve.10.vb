@@ -15,6 +15,14 @@ Partial Friend Class CheckValve
   Private mvarDataOrigin(16) As String
   Private mvarDataOriginDisplay(16) As String
 
+  ' ActionType of BuildJctTypeScenarioData. CompareData is 4, the action under which the other
+  ' junction types save the scenario data and record its origin. No caller passes MoveScenData:
+  ' its number is a guess that matches no other action.
+  Private Enum actionEnum
+    CompareData = 4
+    MoveScenData = 5
+  End Enum
+
 #End Region
 
 #Region "Input File String Reading and Getting Methods"

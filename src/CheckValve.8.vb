@@ -55,7 +55,7 @@ Partial Class CheckValve
 
         LossValueUser = 0.0#
 
-        mvarBaseAreaType = BaseAreaValue.UpstreamPipe
+        mvarBaseAreaType = BaseAreaTypeEnum.baseareaUpstream
         mvarBaseAreaValue = 0.0#
         mvarBaseAreaUnits = "None"
         mvarBaseAreaSqFt = 0.0#
@@ -520,27 +520,27 @@ Partial Class CheckValve
         End If
 
         'Next do the base area popup
-        If mvarBaseAreaType = BaseAreaValue.UserSpecifiedArea Or mvarBaseAreaType = BaseAreaValue.UserSpecifiedDiameter _
+        If mvarBaseAreaType = BaseAreaTypeEnum.baseareaUserArea Or mvarBaseAreaType = BaseAreaTypeEnum.baseareaUserDiameter _
                     Or TypeFlag = 2 Then
             Count = Count + 1
             Select Case mvarBaseAreaType
-                Case BaseAreaValue.UserSpecifiedArea
+                Case BaseAreaTypeEnum.baseareaUserArea
                     JctTypePopUp(Count) = "Base Area= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UnitFamilyEnum.AreaSIPopupFamily, mvarBaseAreaUnits)
-                Case BaseAreaValue.UserSpecifiedDiameter
+                Case BaseAreaTypeEnum.baseareaUserDiameter
                     JctTypePopUp(Count) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UnitFamilyEnum.AreaSIPopupFamily, mvarBaseAreaUnits)
-                Case BaseAreaValue.UpstreamPipe
+                Case BaseAreaTypeEnum.baseareaUpstream
                     If TypeFlag = 2 Then
                         JctTypePopUp(Count) = "Base Area= Upstream Pipe Area"
                     End If
-                Case BaseAreaValue.DownstreamPipe
+                Case BaseAreaTypeEnum.baseareaDownstream
                     If TypeFlag = 2 Then
                         JctTypePopUp(Count) = "Base Area= Downstream Pipe Area"
                     End If
-                Case BaseAreaValue.UpstreamPipeReduced
+                Case BaseAreaTypeEnum.baseareaUpstreamReduced
                     If TypeFlag = 2 Then
                         JctTypePopUp(Count) = "Base Area= Upstream Pipe Area Reduced"
                     End If
-                Case BaseAreaValue.DownstreamPipeReduced
+                Case BaseAreaTypeEnum.baseareaDownstreamReduced
                     If TypeFlag = 2 Then
                         JctTypePopUp(Count) = "Base Area= Downstream Pipe Area Reduced"
                     End If

@@ -71,7 +71,7 @@ Partial Friend Class CheckValve_Form
 					'*******************************************************
 					'*** Take Form Specific Raw Data From CustomJct File ***
 					'*******************************************************
-					RawData_Key = ComponentData.CustomJctObj(CustomIndex).Item(1).BuildDataSetData(True)
+					RawData_Key = ComponentData.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
 					' The data is parsed into a new RawDataSet, so the form's set is a separate
 					' object from the library item.
 					Call TempRawDataObj.ParseDataSetData(RawData_Key, 1, True)

@@ -358,7 +358,7 @@ Partial Friend Class CheckValve_Form
             ' 3.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For index1 = 1 To .NumDesignAlerts
-                SaveDAIDs(index1) = .DesignAlertID(index1)
+                SaveDAIDs(index1) = .DesignAlertSetID(index1)
             Next
             'load the JCT-specific list of Design Alerts in the CheckedListBox.
             ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
@@ -369,7 +369,7 @@ Partial Friend Class CheckValve_Form
                 ' Only new-style alerts are shown checked. Older ones stay in SaveDAIDs but get no
                 ' check mark.
                 If .DesignAlertVersion(index1) >= eDAVersion.NewStyle Then
-                    LocalIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(index1))
+                    LocalIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(index1))
                     ' A saved ID that is not in the list is skipped.
                     If LocalIndex >= 0 Then
                         LST_DesignAlerts.SetItemChecked(LocalIndex, True)

@@ -524,7 +524,7 @@ Partial Module Units_Mod
                 ' What NonCylinderDimension1Units and NonCylinderDimension2Units hold depends on
                 ' Geometry. For an annulus both are lengths (outer pipe ID, inner pipe OD), and
                 ' IDUnits is the hydraulic diameter.
-                ElseIf .Geometry = ANNULUS Then
+                ElseIf .Geometry = pipeEnumData.geometryEnum.Annulus Then
                     Tempstring = .NonCylinderDimension1Units
                     CheckAndSetUnits(Tempstring, UnitTypeLength, UnitType(UnitTypeLength), return_code)
                     If return_code > 0 Then ErrLocation = ErrLocation & vbNewLine & _

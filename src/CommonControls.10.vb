@@ -67,7 +67,7 @@ Partial Module CommonControls
       Next
    End Sub
 
-   Friend Sub SetFormStyles(SourceControl As Object, TabLevel As Integer)
+   Friend Sub SetFormStyles(SourceControl As Object, Optional TabLevel As Integer = 0)
       Try
 
          If TypeOf SourceControl Is DevExpress.XtraTab.XtraTabControl Then

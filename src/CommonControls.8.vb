@@ -285,7 +285,7 @@ Partial Module CommonControls
     ''' and GreaterThan also rejects MaxValue. Only the first broken rule is reported. Failed is
     ''' only ever set to True, so callers can carry it across several checks.
     ''' </summary>
-    Public Sub CheckParameterMagnitude(ByRef TXT_Parameter As Control, Description As String, MinValue As Single, MinValueType As magnitudeValueTypeEnum, MaxValue As Single, MaxValueType As magnitudeValueTypeEnum, Optional ByRef Failed As Boolean = False, Optional ByRef StringMustExist As Boolean = False, Optional ShowMessageBox As Boolean = True, Optional ByRef Message As String = "")
+    Public Sub CheckParameterMagnitude(ByRef TXT_Parameter As Control, Description As String, Optional MinValue As Single = 0, Optional MinValueType As magnitudeValueTypeEnum = magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, Optional MaxValue As Single = 0, Optional MaxValueType As magnitudeValueTypeEnum = magnitudeValueTypeEnum.magnitudeNoMaximum, Optional ByRef Failed As Boolean = False, Optional ByRef StringMustExist As Boolean = False, Optional ShowMessageBox As Boolean = True, Optional ByRef Message As String = "")
         Dim LocalValue As Single, message1 As String
         Dim ParentControl As Object, blnReturnValue As Boolean
         Message = "" ' Initialize the message

@@ -146,7 +146,7 @@ Partial Friend Class ControlValve
             ' For the first event, an equal-to or undefined operator is rejected unless the
             ' parameter is a scenario node input or a global multi-condition. The second event
             ' below has no scenario node input exception.
-            If (EventParameter(0) <> eventScenarioNodeInput AndAlso (EventOperator(0) = operatorEqualTo Or EventOperator(0) < operatorNoneDefined)) And Not (EventParameter(0) = eventGlobalMultiCondition) Then
+            If (EventParameter(0) <> eventScenarioNodeInput AndAlso (EventOperator(0) = operatorEnum.operatorEqualTo Or EventOperator(0) < operatorNoneDefined)) And Not (EventParameter(0) = eventGlobalMultiCondition) Then
                 JctPropertiesOK = False
                 mvarPropDefStatus(mvarNumPropDefs) = 0
             Else
@@ -156,7 +156,7 @@ Partial Friend Class ControlValve
         If AbsoluteTime >= 2 Then
             mvarNumPropDefs = mvarNumPropDefs + 1
             mvarPropDefString(mvarNumPropDefs) = "Second Event Operator"
-            If (EventOperator(1) = operatorEqualTo Or EventOperator(1) < operatorNoneDefined) And Not (EventParameter(1) = eventGlobalMultiCondition) Then
+            If (EventOperator(1) = operatorEnum.operatorEqualTo Or EventOperator(1) < operatorNoneDefined) And Not (EventParameter(1) = eventGlobalMultiCondition) Then
                 JctPropertiesOK = False
                 mvarPropDefStatus(mvarNumPropDefs) = 0
             Else
@@ -181,7 +181,7 @@ Partial Friend Class ControlValve
                     If TransientEventMultiConditionList.ContainsKey("M" & Format(EventOperator(0), "000")) Then
                         With TransientEventMultiConditionList.Item("M" & Format(EventOperator(0), "000"))
                             For Each eventname As String In .Events
-                                If TransientEventSimpleList.Item(eventname).Data.EventOperator = operatorEqualTo Then
+                                If TransientEventSimpleList.Item(eventname).Data.EventOperator = operatorEnum.operatorEqualTo Then
                                     JctPropertiesOK = False
                                     mvarPropDefStatus(mvarNumPropDefs) = 0
                                 Else
@@ -202,7 +202,7 @@ Partial Friend Class ControlValve
                     If TransientEventMultiConditionList.ContainsKey("M" & Format(EventOperator(1), "000")) Then
                         With TransientEventMultiConditionList.Item("M" & Format(EventOperator(1), "000"))
                             For Each eventname As String In .Events
-                                If TransientEventSimpleList.Item(eventname).Data.EventOperator = operatorEqualTo Then
+                                If TransientEventSimpleList.Item(eventname).Data.EventOperator = operatorEnum.operatorEqualTo Then
                                     JctPropertiesOK = False
                                     mvarPropDefStatus(mvarNumPropDefs) = 0
                                 Else
@@ -215,7 +215,7 @@ Partial Friend Class ControlValve
             End If
         End If
         '************************************************************************
-        If OverrideFunction <> cvoverrideFunctionNone Then
+        If OverrideFunction <> cvoverrideFunctionEnum.cvoverrideFunctionNone Then
             ' An override entry is added only when its units are missing.
             If UnitsExist((OverrideUnits)) = False Then
                 JctPropertiesOK = False
@@ -297,7 +297,7 @@ Partial Friend Class ControlValve
             CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
             ' The scenario name is recorded as the origin of a field only when saving and only
             ' when the merged value came from the scenario.
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
         Next NumDataFields
         ' The raw data block is recorded as field 12 for data origin. Blocks 51, 52 and 59 below
         ' follow the same pattern.
@@ -306,7 +306,7 @@ Partial Friend Class ControlValve
         ScenarioData = ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, _
                         ParentPos, ParentString, SepType, ScenData, JctTypeDataSource, ScenarioName)
         BuildJctTypeScenarioData = BuildJctTypeScenarioData & ScenarioData
-        If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(CounterLimit, ScenarioName)
+        If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(CounterLimit, ScenarioName)
 
         ' When only verifying the parent, fields 13 to 25 are neither read nor written.
         If ActionType <> cmfVerifyParent Then  'save a few cycles
@@ -324,7 +324,7 @@ Partial Friend Class ControlValve
                     Ctr = 0
                 End If
                 CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter, Ctr)
-                If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+                If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
             Next NumDataFields
 
             CounterLimit = 917
@@ -339,7 +339,7 @@ Partial Friend Class ControlValve
                 GetStringData(ParentString, ParentPos, SepType, ParentData, ParentCounter)
 
                 CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-                If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+                If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
             Next NumDataFields
 
             ' Fields 19 to 25 exist only in data version 1 or older. A newer side is treated as
@@ -362,7 +362,7 @@ Partial Friend Class ControlValve
                     End If
                     If ScenarioDataVer <= 1 And ParentDataVer <= 1 Then
                         CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-                        If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+                        If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
                     End If
                 Next NumDataFields
             End If  'skip the rest of the string
@@ -372,7 +372,7 @@ Partial Friend Class ControlValve
             GetStringData(ParentString, ParentPos, SepType, ParentData, ParentCounter)
 
             CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
         Next NumDataFields
         ' Scenario data older than version 2 holds four extra fields here. They are recorded under
         ' origin indices 30 to 33, the same indices the next loop uses.
@@ -383,7 +383,7 @@ Partial Friend Class ControlValve
                     GetStringData(ParentString, ParentPos, SepType, ParentData, ParentCounter)
 
                     CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-                    If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+                    If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
                 Next NumDataFields
             End If
         End If
@@ -393,7 +393,7 @@ Partial Friend Class ControlValve
                 GetStringData(ParentString, ParentPos, SepType, ParentData, ParentCounter)
 
                 CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-                If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+                If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
             Next NumDataFields
         End If
 
@@ -402,7 +402,7 @@ Partial Friend Class ControlValve
             ScenarioData = ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, _
                             ParentPos, ParentString, SepType, ScenData, JctTypeDataSource, ScenarioName)
             BuildJctTypeScenarioData = BuildJctTypeScenarioData & ScenarioData
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(CounterLimit, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(CounterLimit, ScenarioName)
         End If
 
         If ActionType <> cmfVerifyParent Then  'save a few cycles
@@ -410,14 +410,14 @@ Partial Friend Class ControlValve
             ScenarioData = ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, _
                             ParentPos, ParentString, SepType, ScenData, JctTypeDataSource, ScenarioName)
             BuildJctTypeScenarioData = BuildJctTypeScenarioData & ScenarioData
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(CounterLimit, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(CounterLimit, ScenarioName)
         End If
         For NumDataFields = 53 To 57
             GetStringData(ScenarioString, IPos, SepType, ScenarioData, ScenarioCounter)
             GetStringData(ParentString, ParentPos, SepType, ParentData, ParentCounter)
 
             CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
         Next NumDataFields
         If ActionType <> cmfVerifyParent Then  'save a few cycles
             For NumDataFields = 58 To 58
@@ -425,21 +425,21 @@ Partial Friend Class ControlValve
                 GetStringData(ParentString, ParentPos, SepType, ParentData, ParentCounter)
 
                 CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-                If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+                If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
             Next NumDataFields
 
             CounterLimit = 59
             ScenarioData = ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, _
                             ParentPos, ParentString, SepType, ScenData, JctTypeDataSource, ScenarioName)
             BuildJctTypeScenarioData = BuildJctTypeScenarioData & ScenarioData
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(CounterLimit, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(CounterLimit, ScenarioName)
         End If
         For NumDataFields = 60 To 66
             GetStringData(ScenarioString, IPos, SepType, ScenarioData, ScenarioCounter)
             GetStringData(ParentString, ParentPos, SepType, ParentData, ParentCounter)
 
             CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
         Next NumDataFields
         For NumDataFields = 67 To 69
             GetStringData(ScenarioString, IPos, SepType, ScenarioData, ScenarioCounter)
@@ -454,7 +454,7 @@ Partial Friend Class ControlValve
                 Ctr = 0
             End If
             CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter, Ctr)
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
         Next NumDataFields
 
         CompareVariableDataString(ActionType, 1, CounterLimit, 4, BuildJctTypeScenarioData, DataFieldLen, _
@@ -467,7 +467,7 @@ Partial Friend Class ControlValve
             GetStringData(ParentString, ParentPos, SepType, ParentData, ParentCounter)
 
             CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioData, ParentData, ScenData, JctTypeDataSource, ScenarioCounter, ParentCounter)
-            If ActionType = cmfsaveScenarioData And ScenData = datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
+            If ActionType = cmfsaveScenarioData And ScenData = datasourceEnum.datasourceScenario Then SetDataOrigin(NumDataFields, ScenarioName)
         Next NumDataFields
 
     End Function

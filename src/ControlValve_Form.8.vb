@@ -444,7 +444,7 @@ Partial Friend Class ControlValve_Form
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For Index = 1 To .NumDesignAlerts
-                SaveDAIDs(Index) = .DesignAlertID(Index)
+                SaveDAIDs(Index) = .DesignAlertSetID(Index)
             Next
 
             ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, Componentinfo.ComponentTypes.ControlValve, True)
@@ -454,7 +454,7 @@ Partial Friend Class ControlValve_Form
                 If .DesignAlertVersion(Index) >= 2 Then
                     ' i is reused here as a list position and is -1 when the alert is not in the
                     ' list.
-                    i = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(Index))
+                    i = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Index))
                     If i >= 0 Then LST_DesignAlerts.SetItemChecked(i, True)
                 End If
             Next

@@ -356,7 +356,7 @@ Partial Friend Class ControlValve_Form
             ' units to 0 and "None" and jumps to Skip, so OverrideType and OverrideStagnation keep
             ' whatever they held before. OverrideAtSteady is written before the jump.
             Select Case MyValveData.OverrideFunction
-                Case cvoverrideFunctionEnum.cvoverrideFunctionLowInletPres, cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPres, cvoverrideFunctionEnum.cvoverrideFunctionHighFlow
+                Case cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure, cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure, cvoverrideFunctionEnum.cvoverrideFunctionHighFlow
                 Case Else
                     MyValveData.OverrideValue = 0.0
                     MyValveData.OverrideUnits = "None"
@@ -704,14 +704,14 @@ Skip:
                     ' PDCV gets no other entry.
                     .RENVEVIAListAdd("No Override Function", cvoverrideFunctionEnum.cvoverrideFunctionNone)
                     If OPT_ValveType_PRV.Checked Then
-                        .RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPres)
+                        .RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
                         .RENVEVIAListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
                     ElseIf OPT_ValveType_PSV.Checked Then
-                        .RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPres)
+                        .RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
                         .RENVEVIAListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
                     ElseIf OPT_ValveType_FCV.Checked Then
-                        .RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPres)
-                        .RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPres)
+                        .RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
+                        .RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
                     ElseIf OPT_ValveType_PDCV.Checked Then
                         'no overrides
                     End If

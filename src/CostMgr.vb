@@ -1880,7 +1880,7 @@ EndForLoops:
         Next jdx
     End Sub
 
-    Friend Sub ReadDBGlobalMultipliers(ByRef CostDBFilename As String, ByRef FileNum As Integer)
+    Friend Sub ReadDBGlobalMultipliers(ByRef CostDBFilename As String, Optional ByRef FileNum As Integer = 0)
         Dim Tempstr As String
         Dim MultIdx As Integer
         Dim IOVal As Integer

@@ -282,7 +282,7 @@ Partial Friend Class CurveFit_Form
 				End If
 			End If
 
-			If (SourceForm.cFormJctObj.JctType = JctTypeEnum.jctTypeOrificeSpray) Then
+			If (SourceForm.cFormJctObj.JctType = JunctionTypeEnum.jctTypeOrificeSpray) Then
 				JctIsSpray = True
 			Else
 				JctIsSpray = False

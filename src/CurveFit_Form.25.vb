@@ -112,8 +112,8 @@ Partial Friend Class CurveFit_Form
         Dim sError As String = ""
         ' Both calls ask for iLargest, so dMax is the largest shear value in X1 and dMin holds the
         ' largest stress value in Y1; both only scale the residual below.
-        CommonNumbers.FindMaxMinLimitInArrayS(X1, NumberofDataPoints, 1, MaxMinEnum.iLargest, dMax, lMax, 0, sError)
-        CommonNumbers.FindMaxMinLimitInArrayS(Y1, NumberofDataPoints, 1, MaxMinEnum.iLargest, dMin, lMin, 0, sError)
+        CommonNumbers.FindMaxMinLimitInArrayS(X1, NumberofDataPoints, 1, MaxMinEnum.MaxFlag, dMax, lMax, 0, sError)
+        CommonNumbers.FindMaxMinLimitInArrayS(Y1, NumberofDataPoints, 1, MaxMinEnum.MaxFlag, dMin, lMin, 0, sError)
 
         '   use of a root finder for evaluating n
         Do

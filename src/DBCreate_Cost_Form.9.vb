@@ -105,7 +105,7 @@ Partial Friend Class DBCreate_Cost_Form
 
         'If filetype was *.nfr, *.pcd, *.cca, or *.kbc, then we need to set the text for the description textbox.
         TXT_Description.Text = Trim(EncryptLine)
-        Call EnableTextBox(TXT_Description)
+        Call EnableTextBox(TXT_Description, False)
         'Turn off editing on the database description.
         Flag = False 'See if this is a valid file type for the form.
         Call LoadHeadingData(FileNumber, "[GENERAL]", ReturnInt, False, GlobalFlag) 'Look to make sure that the file has General data, so we know that the file is a valid Cost Database file
@@ -369,7 +369,7 @@ Partial Friend Class DBCreate_Cost_Form
         'If filetype was *.mcd, *.nfr, *.pcd, *.cca, or *.kbc, then we need to set the text for the description textbox.
         TXT_Description.Text = Trim(EncryptLine)
         'Turn off editing on the database description.
-        Call EnableTextBox(TXT_Description)
+        Call EnableTextBox(TXT_Description, False)
 
         Flag = False 'See if this is a valid file type for the form.
         ' LineNum is reused: first as the heading result, then as the found flag from

@@ -46,7 +46,7 @@ Partial Module DBCustom_Mod
 		cLine = ""
 		' Every line up to and including the section header is copied trimmed; the header compare
 		' ignores case under Option Compare Text.
-		Do Until cLine = DatabaseObj(1).GetDBSectionHeader(DBTypeEnum.DBType_CustomFluid) Or EOF(FileNum2)
+		Do Until cLine = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldFluids) Or EOF(FileNum2)
 			cLine = LineInput(FileNum2)
 			cLine = cLine.Trim 
 			PrintLine(FileNum1, cLine)
@@ -461,7 +461,7 @@ fferror:
         cLine = ""
         ' Every line up to and including the Insulation header is copied trimmed, so the header
         ' itself appears once in the output.
-        Do Until cLine.Trim = DatabaseObj(1).GetDBSectionHeader(DBTypeEnum.DBType_Insulation) Or EOF(FileNum2)
+        Do Until cLine.Trim = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldInsulation) Or EOF(FileNum2)
 
             cLine = LineInput(FileNum2)
             cLine = cLine.Trim
@@ -471,7 +471,7 @@ fferror:
             ' A blank line separates the new section from the previous text unless the last line
             ' read was empty, which also covers an empty file.
             If Not String.IsNullOrEmpty(cLine) Then PrintLine(FileNum1, " ")
-            PrintLine(FileNum1, DatabaseObj(1).GetDBSectionHeader(DBTypeEnum.DBType_Insulation))
+            PrintLine(FileNum1, DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldInsulation))
             PrintLine(FileNum1, "Number= 1")
         Else
             ' we are at the beginning of the Insulation section
@@ -576,7 +576,7 @@ ferror:
         FileOpen(FileNum2, DatabaseObj(DBIndex).FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
 
         cLine = ""
-        Do Until cLine = DatabaseObj(1).GetDBSectionHeader(DBTypeEnum.DBType_Insulation) Or EOF(FileNum2)
+        Do Until cLine = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldInsulation) Or EOF(FileNum2)
             cLine = LineInput(FileNum2)
             cLine = cLine.Trim
             PrintLine(FileNum1, cLine)

@@ -30,7 +30,7 @@ Partial Module DBCustom_Mod
         ' Copies every line up to and including the insulation header. The header comes from the
         ' first database whatever DBIndex is, and Option Compare Text makes the comparison
         ' case-insensitive.
-        Do While CTRL <> DatabaseObj(1).GetDBSectionHeader(GlobalDeclarations.dbTypeEnum.DB_Insulation, False) And Not EOF(FN2)
+        Do While CTRL <> DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldInsulation, False) And Not EOF(FN2)
             CTRL = LineInput(FN2)
             CTRL = CTRL.Trim
             PrintLine(FN1, CTRL)
@@ -119,7 +119,7 @@ DBError:
         FileOpen(FN2, DatabaseObj(DBIndex).FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared, -1)
 
         CTRL = ""                    ' clear out ctrl
-        Do While CTRL <> DatabaseObj(1).GetDBSectionHeader(GlobalDeclarations.dbTypeEnum.DB_Insulation, False) And Not EOF(FN2)
+        Do While CTRL <> DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldInsulation, False) And Not EOF(FN2)
             CTRL = LineInput(FN2)
             CTRL = CTRL.Trim
             PrintLine(FN1, CTRL)
@@ -238,14 +238,14 @@ DBError:
         For j = 1 To NumDatabases
 
 
-            If DatabaseObj(j).IsDBFieldConnected(dbTypeEnum.DB_Insulation) Then   ' all insulations are stored in DB_Insulation
+            If DatabaseObj(j).IsDBFieldConnected(DatabaseObject.dbFieldTypes.dbFieldInsulation) Then   ' all insulations are stored in DB_Insulation
 
                 FN = FreeFile()
                 FileOpen(FN, DatabaseObj(j).FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared, 1)
 
                 ' The section header is always taken from the first database and used for every
                 ' file.
-                FindHeading(FN, DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_Insulation, False), ier, False, False)
+                FindHeading(FN, DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldInsulation, False), ier, False, False)
                 If ier = 0 Then
                     ReadNumberOfItems(FN, "Number", Number, ier, False)
                     If ier = 0 Then
@@ -515,7 +515,7 @@ DBError:
             ' value maps straight back to DatabaseObj.
             .RENVEVIAListAdd("All Cost Databases", 0)
             For i = 1 To NumDatabases
-                If (DatabaseObj(i).DBCategory = dbCategoryEnum.dbtypeCost) Or (DatabaseObj(i).DBCategory = dbCategoryEnum.dbtypeCEDD) Then
+                If (DatabaseObj(i).DBCategory = DatabaseObject.dbcategoryEnum.dbtypeCost) Or (DatabaseObj(i).DBCategory = DatabaseObject.dbcategoryEnum.dbtypeCEDD) Then
                     ' An ItemType of 0 lists every cost or CEDD database, without checking
                     ' connected fields.
                     If ItemType = 0 Then
@@ -539,7 +539,7 @@ DBError:
         ComboString = "All Cost Databases"
         For i = 1 To NumDatabases
             With DatabaseObj(i)
-                If (.DBCategory = dbCategoryEnum.dbtypeCost) Or (.DBCategory = dbCategoryEnum.dbtypeCEDD) Then
+                If (.DBCategory = DatabaseObject.dbcategoryEnum.dbtypeCost) Or (.DBCategory = DatabaseObject.dbcategoryEnum.dbtypeCEDD) Then
                     If ItemType = 0 Then
                         ComboString = ComboString & TempString & .Description
                     ElseIf .IsDBFieldConnected(ItemType) Then
@@ -593,8 +593,8 @@ DBError:
 
 
                         Select Case DBI
-                            Case dbTypeEnum.DB_ComponentPrefs
-                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_ComponentPrefs, False)
+                            Case DatabaseObject.dbFieldTypes.dbFieldComponent
+                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldComponent, False)
                                 LoadHeadingData(FileNumber, sectionHeader, NumCategoriesFound, False, False)
                                 If NumCategoriesFound > 0 Then
                                     ' start reading DB ctrl + ending with blank line, then we are done
@@ -602,8 +602,8 @@ DBError:
                                     BuildOutputData(-1, OutputData, ReadString)
                                 End If
 
-                            Case dbTypeEnum.DB_WorkspaceFile
-                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_WorkspaceFile, False)
+                            Case DatabaseObject.dbFieldTypes.dbFieldWorkspacePref
+                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldWorkspacePref, False)
                                 LoadHeadingData(FileNumber, sectionHeader, NumCategoriesFound, False, False)
                                 If NumCategoriesFound > 0 Then
                                     ' start reading DB ctrl + ending with blank line, then we are done
@@ -615,8 +615,8 @@ DBError:
                                     WorkspaceFlowSymbolRead(i, ReadString)
                                     UpdateViewSettings(WorkspacePref, FORMWorkspace.DiagramWS, WorkspacePrefTemp, True)
                                 End If
-                            Case dbTypeEnum.DB_ToolboxFile
-                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_ToolboxFile, False)
+                            Case DatabaseObject.dbFieldTypes.dbFieldToolboxPref
+                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldToolboxPref, False)
                                 LoadHeadingData(FileNumber, sectionHeader, NumCategoriesFound, False, False)
                                 If NumCategoriesFound > 0 Then
                                     ' start reading DB ctrl + ending with blank line, then we are done
@@ -624,8 +624,8 @@ DBError:
                                     ToolboxPrefRead(i, ReadString)
                                 End If
 
-                            Case dbTypeEnum.DB_ReportFile
-                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_ReportFile, False)
+                            Case DatabaseObject.dbFieldTypes.dbFieldPrintPageConfig
+                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldPrintPageConfig, False)
                                 LoadHeadingData(FileNumber, sectionHeader, NumCategoriesFound, False, False)
                                 If NumCategoriesFound > 0 Then
                                     ' start reading DB ctrl + ending with blank line, then we are done
@@ -633,32 +633,32 @@ DBError:
                                     PrintPageConfigRead(ReadString)
                                 End If
 
-                            Case dbTypeEnum.DB_ParamPref
-                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_ParamPref, False)
+                            Case DatabaseObject.dbFieldTypes.dbFieldParameterPref
+                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldParameterPref, False)
                                 LoadHeadingData(FileNumber, sectionHeader, NumCategoriesFound, False, False)
                                 If NumCategoriesFound > 0 Then
                                     ' start reading DB ctrl + ending with blank line, then we are done
                                     i = 0
                                     ParamPrefRead(i, ReadString)
                                 End If
-                            Case dbTypeEnum.DB_Units
-                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_Units, False)
+                            Case DatabaseObject.dbFieldTypes.dbFieldUnitPref
+                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldUnitPref, False)
                                 LoadHeadingData(FileNumber, sectionHeader, NumCategoriesFound, False, False)
                                 If NumCategoriesFound > 0 Then
                                     ' start reading DB ctrl + ending with blank line, then we are done
                                     i = 0
                                     UnitPrefRead(i, ReadString, False)
                                 End If
-                            Case dbTypeEnum.DB_MD
-                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_MD, False)
+                            Case DatabaseObject.dbFieldTypes.dbFieldModelDataPref
+                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldModelDataPref, False)
                                 LoadHeadingData(FileNumber, sectionHeader, NumCategoriesFound, False, False)
                                 If NumCategoriesFound > 0 Then
                                     ' start reading DB ctrl + ending with blank line, then we are done
                                     i = 0
                                     MDPrefRead(i, ReadString, appNumbers.appNumberCurrent, 0)
                                 End If
-                            Case dbTypeEnum.DB_VisualInformation
-                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(dbTypeEnum.DB_VisualInformation, False)
+                            Case DatabaseObject.dbFieldTypes.dbFieldVisualPref
+                                sectionHeader = DatabaseObj(1).GetDBSectionHeader(DatabaseObject.dbFieldTypes.dbFieldVisualPref, False)
                                 LoadHeadingData(FileNumber, sectionHeader, NumCategoriesFound, False, False)
                                 If NumCategoriesFound > 0 Then
                                     ' start reading DB ctrl + ending with blank line, then we are done

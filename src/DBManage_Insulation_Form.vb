@@ -378,7 +378,7 @@ Friend Class DBManage_Insulation_Form
         ListIndex = -1
         LST_Insulation.BindStart()
         For I = 1 To NumCustomInsulations
-            If Not DatabaseObj(CustomInsulationObj(I).DBSourceNum).DBSourceType = DBSourceTypeEnum.UserTextFileSourceType Or ListIndex Then
+            If Not DatabaseObj(CustomInsulationObj(I).DBSourceNum).DBSourceType = DatabaseObject.dbsourcetypeEnum.UserTextFileSourceType Or ListIndex Then
                 LST_Insulation.RENVEVIAListAdd(CustomInsulationObj(I).Name, I)
             End If
         Next I

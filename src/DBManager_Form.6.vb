@@ -554,7 +554,7 @@ Partial Friend Class DBManager_Form
 								Call LoadHeadingData(fnum, DatabaseObj(1).GetDBSectionHeader(dbcategoryPrefIndex.dbcategoryVRColors, False), NumPipeMatLines, False, False)
 								If NumPipeMatLines > 0 Then
 									LineIndex = 0
-									Call BuildVRControlData(-1, VisualOutput, , FileIOLine)
+									Call BuildVRControlData(-1, VisualOutput, "", FileIOLine)
 								End If
 						End Select
 						

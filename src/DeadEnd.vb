@@ -116,7 +116,7 @@ Class DeadEnd
 						Select Case ChangeOptVar
 							' SizedOptimization is not among the accepted values, so it cannot be
 							' set through this call.
-							Case NoOptimization, CostReportOnlyOptimization, CostMinimizationOptimization
+							Case OptimizeFlags.NoOptimization, CostReportOnlyOptimization, CostMinimizationOptimization
 								OptimizeFlag = ChangeOptVar
 							Case Else
 								ChangeErrorStatus = ChangeObjErrorEnum.chngerrParamValueInvalid
@@ -435,7 +435,7 @@ Class DeadEnd
 		JctName = JctTypeName
 		MaxNumPipes = mvarMaxNumPipes
 		SpcCond = NoSpecialConditionModel
-		mvarOptimizeFlag = NoOptimization
+		mvarOptimizeFlag = OptimizeFlags.NoOptimization
 		
 		JctCostDBDesc = "NA"
 		JctHasPipeValues = False

@@ -667,7 +667,7 @@ Friend Class Deadend_Form
             NumSaveDAIDs = .NumDesignAlerts : ReDim SaveDAIDs(NumSaveDAIDs)
             Dim TmpCtr As Integer
             For TmpCtr = 1 To .NumDesignAlerts
-                SaveDAIDs(TmpCtr) = .Item(TmpCtr)
+                SaveDAIDs(TmpCtr) = .DesignAlertSetID(TmpCtr)
             Next TmpCtr
             Call DesignAlertMgr.FillDesignAlertCheckedList(Me.LST_DesignAlerts, 1, False)
             For TmpCtr = 1 To .NumDesignAlerts
@@ -675,7 +675,7 @@ Friend Class Deadend_Form
                 ' junction's list from the ticked items as version 2, so earlier entries do not
                 ' survive a save from this form.
                 If .DesignAlertVersion(TmpCtr) >= 2 Then 'Get rid wsp level dependencies
-                    Dim ListIndex As Integer = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .Item(TmpCtr))
+                    Dim ListIndex As Integer = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .DesignAlertSetID(TmpCtr))
                     If ListIndex >= 0 Then
                         Me.LST_DesignAlerts.SetItemChecked(ListIndex, True)
                     End If
@@ -1203,7 +1203,7 @@ Friend Class Deadend_Form
         Call DesignAlertMgr.FillDesignAlertCheckedList(Me.LST_DesignAlerts, 1, False)
         If Me.CurrentJctIndex > 0 Then
             For RowCtr = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                DAIndex = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, JctObj(CurrentJctIndex).Item(RowCtr))
+                DAIndex = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(RowCtr))
                 If DAIndex >= 0 Then
                     Me.LST_DesignAlerts.SetItemChecked(DAIndex, True)
                 End If

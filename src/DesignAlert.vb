@@ -524,7 +524,7 @@ Friend Class DesignAlert
                             SolveMod.GetPipeOutputVars(Result, Parameter, Units, ObjIndex, , True, TimeStep, False)
                             GetValueThatViolatedDAInUserUnits = Result(ObjIndex)
                         Case ComponentData.objtypesEnum.objtypePumpSummary
-                            SolveMod.GetPumpSumOutputVars(1, RecordsArray, Result, Parameter, Units, ObjIndex, , True, TimeStep, False)
+                            SolveMod.GetPumpSumOutputVars(1, RecordsArray, Result, Parameter, Units, ObjIndex, False, True, TimeStep, False)
                             GetValueThatViolatedDAInUserUnits = Result(ObjIndex)
                         Case ComponentData.objtypesEnum.objtypeHexSummary
                             SolveMod.GetHexSumOutputVars(1, RecordsArray, Result, Parameter, Units, ObjIndex, True, TimeStep, False)

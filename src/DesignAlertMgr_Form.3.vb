@@ -48,7 +48,7 @@ Partial Friend Class DesignAlertMgr_Form
         FormDesignAlertSet.DASetName = DesignAlertMgr.DesignAlertSet(CurrentDASetIndex).DASetName
         ' CopyMeFrom copies the form set into the manager, so the form set must be cleared and
         ' renamed first or the copy would bring back the removed objects and the old name.
-        DesignAlertMgr.DesignAlertSet(CurrentDASetIndex).CopyMeFrom(FormDesignAlertSet)
+        DesignAlertMgr.DesignAlertSet(CurrentDASetIndex).CopyMeFrom(FormDesignAlertSet, False, False)
         Select Case Newtype
             Case objtypesEnum.objtypePipe
                 With CMB_AvailableDA

@@ -297,7 +297,7 @@ Partial Friend Class DesignAlertMgr_Form
 
         ' The new set is filled from the working copy built in ShowDAFromOutputWindow, including
         ' its parameter and object type.
-        DesignAlertMgr.DesignAlertSet(NewDAIndex).CopyMeFrom(FormDesignAlertSet, True)
+        DesignAlertMgr.DesignAlertSet(NewDAIndex).CopyMeFrom(FormDesignAlertSet, True, False)
 
         ' The new index must be current before UpdateDAObjectTags so the list selection is written
         ' to the new alert.
@@ -400,7 +400,7 @@ Partial Friend Class DesignAlertMgr_Form
         End Try
 
 
-        DesignAlertMgr.SaveAllDesignAlerts(FormEditLog)
+        DesignAlertMgr.SaveAllDesignAlerts(FormEditLog, False)
 
         FormEditLog.Close()
 
@@ -460,9 +460,9 @@ Partial Friend Class DesignAlertMgr_Form
         End If
 
         'if heading was found then fall through in code
-        LoadHeadingData(FormEditLog, "[DESIGN ALERTS]")
+        LoadHeadingData(FormEditLog, "[DESIGN ALERTS]", 0)
 
-        DesignAlertMgr.ReadAllDesignAlerts(FormEditLog, , LineIn)
+        DesignAlertMgr.ReadAllDesignAlerts(FormEditLog, False, LineIn)
 
         FileClose(FormEditLog)
 

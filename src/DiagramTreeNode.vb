@@ -100,8 +100,8 @@ Friend Class DiagramTreeNode
         Return MyBase.GetContextMenu(view)
     End Function
 
-    Sub New(ByVal TNodeType As DiagramTreeNodeTypeEnum, ByVal sKey As String,
-            ByVal IncludeInCount As Boolean)
+    Sub New(ByVal TNodeType As DiagramTreeNodeTypeEnum, Optional ByVal sKey As String = "",
+            Optional ByVal IncludeInCount As Boolean = False)
 
         Me.Key = sKey
         Me.Counted = IncludeInCount

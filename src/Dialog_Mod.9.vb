@@ -36,9 +36,9 @@ Partial Module Dialog_Mod
         Dim Filter As String = ("Text (*.txt)|*.txt|" & "Data (*.dat)|*.dat|" & "All (*.*)|*.*")
         Dim FileExtension As String = ".txt"
         Dim Filename As String = "*.txt"
-        DialogResult1 = DisplayOpenFileDialog(Dialog_Title:=TitleString,
+        DialogResult1 = DisplayOpenFileDialog(Title:=TitleString,
                                               Filter:=Filter,
-                                              FileExtension:=FileExtension,
+                                              DefaultExt:=FileExtension,
                                               FileName:=Filename)
 
         If DialogResult1 = Windows.Forms.DialogResult.OK Then
@@ -72,10 +72,10 @@ Partial Module Dialog_Mod
 
                     'S1(0) is the x-value.
                     'S1(i) is the y-value for each series.
-                    FORMGraph.GraphSeriesAddPoint(Series1:=SeriesList(i - 1),
+                    FORMGraph.GraphSeriesAddPoint(s:=SeriesList(i - 1),
                                                   X:=CSng(S1(0)),
                                                   Y:=CSng(S1(i)),
-                                                  SortData:=True)
+                                                  ComparePrev:=True)
 
                 Next i
 
@@ -85,8 +85,8 @@ Partial Module Dialog_Mod
             ' index of the series just added.
             For Each Series1 In SeriesList
                 FORMGraph.GRA_Data.Series.Add(Series1)
-                FORMGraph.FormatSeriesLine(XZ1:=FORMGraph.GRA_Data.Series.Count - 1,
-                                           Series1:=Series1)
+                FORMGraph.FormatSeriesLine(icount:=FORMGraph.GRA_Data.Series.Count - 1,
+                                           dss:=Series1)
             Next Series1
 
         End If

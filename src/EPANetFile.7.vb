@@ -232,7 +232,7 @@ Partial Class EPANetFile
         ''' curveType, curveXtype and curveYtype arguments are used only when the curve is created.
         ''' </summary>
         Public Sub AddCurvePair(ByVal curveID As String, ByVal curveType As String, ByVal curveXtype As String,
-                                ByVal curveYtype As String, ByVal xIn As Double, ByVal yIn As Double)
+                                ByVal curveYtype As String, ByVal xIn As Double, Optional ByVal yIn As Double = 0)
             Dim curveExists As Boolean = False
             Dim cIndex As Integer = 1
             Dim i As Integer

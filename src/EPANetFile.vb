@@ -28,7 +28,7 @@ Partial Friend Class EPANetFile
         FileClose(fid)
 
     End Sub
-    Public Sub ShowProgress(msg As String, ByRef count As Integer, total As Integer)
+    Public Sub ShowProgress(msg As String, ByRef count As Integer, Optional total As Integer = 0)
         ' An empty message clears the status bar and leaves count unchanged.
         If msg = "" Then
             FORMMDI.displayStatus("")

@@ -61,7 +61,7 @@ Partial Friend Class ExcelExportManager
         'variables.
         With ExportItem
             Select Case .ExportType
-                Case ExcelExportItem.ExportTypeEnum.exporttypeOneObjectOneParameter
+                Case Global.CodeBase.ExcelExportItem.ExportTypeEnum.exporttypeOneObjectOneParameter
 
                     Select Case .SourceObjectType
                         Case ComponentData.objtypesEnum.objtypePipeTransient,
@@ -83,7 +83,7 @@ Partial Friend Class ExcelExportManager
                     ParamUnitFamilyList.Add(.UnitFamily)
                     ParamUnitsStringList.Add(.Units)
 
-                Case ExcelExportItem.ExportTypeEnum.exporttypeAllObjectsOneParameter
+                Case Global.CodeBase.ExcelExportItem.ExportTypeEnum.exporttypeAllObjectsOneParameter
 
                     ObjectIndexSortedList = GetSortedTagIndexList(.SourceObjectType)
 
@@ -91,7 +91,7 @@ Partial Friend Class ExcelExportManager
                     ParamUnitFamilyList.Add(.UnitFamily)
                     ParamUnitsStringList.Add(.Units)
 
-                Case ExcelExportItem.ExportTypeEnum.exporttypeOneObjectAllParameters
+                Case Global.CodeBase.ExcelExportItem.ExportTypeEnum.exporttypeOneObjectAllParameters
 
                     Select Case .SourceObjectType
                         Case ComponentData.objtypesEnum.objtypePipeTransient,
@@ -108,7 +108,7 @@ Partial Friend Class ExcelExportManager
                     ' so a given index refers to the same parameter in each list.
                     GetListOfOutputParams(.SourceObjectType, ParamIndexList, ParamUnitFamilyList, ParamUnitsStringList, 0)
 
-                Case ExcelExportItem.ExportTypeEnum.exporttypeAllObjectsAllParameters
+                Case Global.CodeBase.ExcelExportItem.ExportTypeEnum.exporttypeAllObjectsAllParameters
 
                     ObjectIndexSortedList =
                         GetSortedTagIndexList(.SourceObjectType)
@@ -377,7 +377,7 @@ Partial Friend Class ExcelExportManager
 
         With ExportItem
             Select Case .ExportType
-                Case ExcelExportItem.ExportTypeEnum.exporttypeOneObjectOneParameter
+                Case Global.CodeBase.ExcelExportItem.ExportTypeEnum.exporttypeOneObjectOneParameter
 
                     Select Case .SourceObjectType
                         Case ComponentData.objtypesEnum.objtypePipeInternal
@@ -396,7 +396,7 @@ Partial Friend Class ExcelExportManager
                     ParamUnitsStringList.Add(.Units)
 
 
-                Case ExcelExportItem.ExportTypeEnum.exporttypeAllObjectsOneParameter
+                Case Global.CodeBase.ExcelExportItem.ExportTypeEnum.exporttypeAllObjectsOneParameter
 
                     ObjectIndexSortedList =
                         GetSortedTagIndexList(.SourceObjectType)
@@ -406,7 +406,7 @@ Partial Friend Class ExcelExportManager
                     ParamUnitsStringList.Add(.Units)
 
 
-                Case ExcelExportItem.ExportTypeEnum.exporttypeOneObjectAllParameters
+                Case Global.CodeBase.ExcelExportItem.ExportTypeEnum.exporttypeOneObjectAllParameters
 
                     Select Case .SourceObjectType
                         Case ComponentData.objtypesEnum.objtypePipeInternal
@@ -423,7 +423,7 @@ Partial Friend Class ExcelExportManager
                     GetListOfOutputParams(.SourceObjectType, ParamIndexList, ParamUnitFamilyList,
                                               ParamUnitsStringList, 0)
 
-                Case ExcelExportItem.ExportTypeEnum.exporttypeAllObjectsAllParameters
+                Case Global.CodeBase.ExcelExportItem.ExportTypeEnum.exporttypeAllObjectsAllParameters
 
                     ObjectIndexSortedList =
                         GetSortedTagIndexList(.SourceObjectType)

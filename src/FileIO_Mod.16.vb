@@ -329,7 +329,7 @@ Partial Module FileIO_Mod
             TmpFile.WriteLine(TmpStr)
         End If
 
-        SaveParamPref(TmpFile) ' Save parameter preferences
+        SaveParamPref(TmpFile, False) ' Save parameter preferences
         TmpFile.WriteLine()
 
         TEMPS = ""

@@ -32,7 +32,7 @@ Partial Friend Class GISMainForm
     Private Sub GISFilesForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Load the fonts and formatting. This should be done as the last step in form initialization.
         CommonControls.SetFonts(Me)
-        CommonControls.SetFormStyles(Me)
+        CommonControls.SetFormStyles(Me, 0)
 
         With GISFileGrid                                                             ' Set up flex grid column properties
             .ColumnCollection.Item(GISFileGridColumnEnum.GISFileGridColumnEnumCheck).Caption = ""

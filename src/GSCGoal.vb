@@ -586,7 +586,7 @@ Friend Class GSCGoal
                                 NumItems = .NumJcts
                                 For ListIndex = 1 To NumItems
                                     JctIndex = .JctIndex(ListIndex)
-                                    Call GetJctOutputVars(JctOutputValues, GroupSumParamType, ,
+                                    Call GetJctOutputVars(JctOutputValues, GroupSumParamType, "",
                                                           JctIndex, , , UseOutputFile, 3)
                                     'reset special condition values to zero so don't count in sums
                                     If JctOutputValues(JctIndex) < GetSpecialOutputFlags(0, False) Then
@@ -600,10 +600,10 @@ Friend Class GSCGoal
                                             'also this stuff gets messy with heat flux control, etc.
                                             Select Case ParameterType
                                                 Case ParameterTypeEnum.Pressure
-                                                    Call GetJctOutputVars(JctOutputValues, JRoutputEnum.PdropCurrent, , JctIndex, , , UseOutputFile, 3)
+                                                    Call GetJctOutputVars(JctOutputValues, JRoutputEnum.PdropCurrent, "", JctIndex, , , UseOutputFile, 3)
                                                     JctOutputValues(JctIndex) = JctOutputValues(JctIndex)
                                                 Case ParameterTypeEnum.Flow
-                                                    Call GetJctOutputVars(JctOutputValues, JRoutputEnum.VCoeffCurrent, , JctIndex, , , UseOutputFile, 3)
+                                                    Call GetJctOutputVars(JctOutputValues, JRoutputEnum.VCoeffCurrent, "", JctIndex, , , UseOutputFile, 3)
                                                     JctOutputValues(JctIndex) = JctOutputValues(JctIndex)
                                             End Select
                                         End If
@@ -621,7 +621,7 @@ Friend Class GSCGoal
                                 NumItems = .NumPipes
                                 For ListIndex = 1 To NumItems
                                     PipeIndex = .PipeIndex(ListIndex)
-                                    Call GetPipeOutputVars(PipeOutputValues, GroupSumOutParam, ,
+                                    Call GetPipeOutputVars(PipeOutputValues, GroupSumOutParam, "",
                                                            PipeIndex, , , -1, UseOutputFile)
                                     'reset special condition values to zero so don't count in sums
                                     If PipeOutputValues(PipeIndex) < GetSpecialOutputFlags(0) Then

@@ -20,12 +20,12 @@ Partial Friend Class GSCMgr_Form
       ' row.
       Select Case .TextMatrix(RowObjPar, 2)    'get object type
         Case PipeConstant
-          PipeIndex = GetPipeIndexForRow(GRD_Variables, RowObjPar)
+          PipeIndex = GetPipeIndexForRow(GRD_Variables, RowObjPar, 4)
           ' An index of 0 or below means the row has no matching object, so the workspace is left
           ' unchanged.
           If PipeIndex <= 0 Then Exit Sub
         Case Else
-          JctIndex = GetJctIndexForRow(GRD_Variables, RowObjPar)
+          JctIndex = GetJctIndexForRow(GRD_Variables, RowObjPar, 4)
           If JctIndex <= 0 Then Exit Sub
       End Select
     End With
@@ -36,7 +36,7 @@ Partial Friend Class GSCMgr_Form
       .WorkspacePipeIndex = PipeIndex
     End With
 
-    OpenSpecWindow()
+    OpenSpecWindow(-1, -1)
   End Sub
   Private Sub GRD_Variables_MouseDown(eventSender As System.Object, eventArgs As System.Windows.Forms.MouseEventArgs) Handles GRD_Variables.MouseDown
 
@@ -77,10 +77,10 @@ Partial Friend Class GSCMgr_Form
       With GRD_Variables
         Select Case .TextMatrix(RowObjPar, 2)
           Case PipeConstant
-            PipeIndex = GetPipeIndexForRow(GRD_Variables, RowObjPar)
+            PipeIndex = GetPipeIndexForRow(GRD_Variables, RowObjPar, 4)
             If PipeIndex <= 0 Then Exit Sub
           Case Else
-            JctIndex = GetJctIndexForRow(GRD_Variables, RowObjPar)
+            JctIndex = GetJctIndexForRow(GRD_Variables, RowObjPar, 4)
             If JctIndex <= 0 Then Exit Sub
         End Select
       End With

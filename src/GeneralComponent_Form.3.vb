@@ -432,7 +432,7 @@ Partial Friend Class GeneralComponent_Form
             ' still has one unused element.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For Index1 As Integer = 1 To .NumDesignAlerts
-                SaveDAIDs(Index1) = .DesignAlert(Index1)
+                SaveDAIDs(Index1) = .DesignAlertSetID(Index1)
             Next Index1
 
             'Fill Listbox and Handle Newly added ones (this will do all the checking)
@@ -443,7 +443,7 @@ Partial Friend Class GeneralComponent_Form
                 ' Only alerts of version 2 or higher are checked here; the fill call above handles
                 ' the rest.
                 If .DesignAlertVersion(Index1) >= 2 Then
-                    Dim CheckListBoxIndex As Integer = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlert(Index1))
+                    Dim CheckListBoxIndex As Integer = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Index1))
                     If CheckListBoxIndex >= 0 Then
                         LST_DesignAlerts.SetItemChecked(CheckListBoxIndex, True)
                     End If

@@ -755,7 +755,7 @@ Partial Class GeneralComponent_Form
                 ' Raw data taken from a custom component gets "None" as both its file name and its
                 ' reference key.
                 FormJctObj.RawDataFileName = "None"
-                TempStr = ComponentData.CustomJctObj(CustomIndex).Item(1).BuildDataSetData(True)
+                TempStr = ComponentData.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
                 TempRawDataObj.ParseDataSetData(TempStr, 1, True)
                 TempRawDataObj.RefKey = "None"
             End If

@@ -63,7 +63,7 @@ Friend Class Graph_Cls
     Friend Property MultiPumps As New List(Of GraphMultiPump)
     Friend Property Scenarios() As New List(Of Integer)
     Friend Property PORAOR() As Integer
-    Friend Property AnalysisType() As GlobalDeclarations.analysisTypeEnum = GlobalDeclarations.analysisTypeEnum.AnalysisNormal
+    Friend Property AnalysisType() As GlobalDeclarations.analysisTypeEnum = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady
 
     ''' <summary>
     ''' Sends the empty string through SetProperties, so defaults are defined in one place.
@@ -129,7 +129,7 @@ Friend Class Graph_Cls
         MultiPumps.Clear()
         Me.Converted = False
         Me.PORAOR = 0
-        Me.AnalysisType = GlobalDeclarations.analysisTypeEnum.AnalysisNormal
+        Me.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady
         Scenarios.Clear()
 
         ' An empty string leaves every field at its default, but still raises PropertiesChanged.
@@ -347,7 +347,7 @@ Friend Class Graph_Cls
                     If IsNumeric(Val1(35)) Then
                         AnalysisType = CInt(Val1(35))
                     Else
-                        AnalysisType = GlobalDeclarations.analysisTypeEnum.AnalysisNormal
+                        AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady
                     End If
                 End If
             Catch

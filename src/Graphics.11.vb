@@ -18,7 +18,7 @@ Partial Module Graphics
         ''' ends the text. Steady pipe output starts "VRPipeDROutput= ".
         ''' </summary>
         Friend Function GetVRDesignRequirementStringForFileWrite(ByVal DRType As DesignRequirementTypeEnum, ByVal VRMode As VRModeEnum) As String
-            Dim sb As New Text.StringBuilder
+            Dim sb As New System.Text.StringBuilder
             Dim VRModeString As String
             Dim DRTypeKeyword As String
 

@@ -7,6 +7,9 @@ Partial Module Graphics
 
     Partial Friend Class ColorMapInfo
 
+        Sub New()
+        End Sub
+
         ''' <summary>
         ''' BuildStr is "|"-separated. Fields 0 to 8 are always read, and fields 9 to 22 only for
         ''' apps other than 1 and 6. A shorter string throws IndexOutOfRangeException. An empty or
@@ -134,14 +137,14 @@ Partial Module Graphics
                 _Min = 0
             Else
                 If outputGroup(Math.Abs(ParamID)).InputType Then
-                    GetPipeOutputVars(DblMax, ParamID, Units, , , , pidx)
+                    GetPipeOutputVars(DblMax, ParamID, Units, 0, , , pidx)
                 Else
                     If Not TransOutFile.FileIsOpen Then
                         CloseMSOutputFiles()
                         TransOutFile.OpenFile()
                     End If
                     If Group = OutputParamGroupEnum.paramGroupPipe Then
-                        GetPipeOutputVars(DblMax, ParamID, Units, , False, , pidx, UseOutputFileOnly)
+                        GetPipeOutputVars(DblMax, ParamID, Units, 0, False, , pidx, UseOutputFileOnly)
                     ElseIf Group = OutputParamGroupEnum.paramGroupPipeTransient And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                         If Not TransOutFile.FileIsOpen Then
                             CloseMSOutputFiles()
@@ -415,7 +418,7 @@ Partial Module Graphics
             If Group = OutputParamGroupEnum.paramGroupPipe Or XTSEnabled = True Or (SSLEnabled = True And Group = OutputParamGroupEnum.paramGroupSlurry) Then
                 If outputGroup(ParamID).InputType Then
                     'If parameter is a pipe-property, then load the input data to the value array, DblMax().
-                    GetPipeOutputVars(DblMax, ParamID, Units)
+                    GetPipeOutputVars(DblMax, ParamID, Units, 0)
                 Else
                     'If we reach this statement, the parameter is an UnderlyingOutput or an Output parameter.  
                     'If there is no output or no color map layer, then gray out the pipes and exit the sub
@@ -434,7 +437,7 @@ Partial Module Graphics
                         If SSLEnabled = True And Group = OutputParamGroupEnum.paramGroupSlurry Then
 
                         Else
-                            GetPipeOutputVars(DblMax, ParamID, Units, , False, , TimeStep, UseOutputFileOnly)
+                            GetPipeOutputVars(DblMax, ParamID, Units, 0, False, , TimeStep, UseOutputFileOnly)
                         End If
 
                     End If

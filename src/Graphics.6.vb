@@ -119,7 +119,7 @@ Partial Module Graphics
 
                 If OutputParams(paramId).TextOnlyOutput Then
                     Dim OutputTextLine(MaxJctIndex) As String
-                    SolveMod.GetJctInputVars(OutputTextLine, paramId)
+                    SolveMod.GetJctInputVars(OutputTextLine, paramId, 0)
                     For ctr = 1 To numAllSelectedJuncs
                         VRParamValuesByParam(paramId)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(paramId)(arrIntegerPID(ctr)), OutputTextLine(ctr))
                     Next ctr
@@ -164,15 +164,15 @@ Partial Module Graphics
                     Dim OutputTextLine(MaxJctIndex) As String
                     Select Case GroupEnum
                         Case ComponentData.OutputParamGroupEnum.paramGroupJct, ComponentData.OutputParamGroupEnum.paramGroupJctTransient
-                            SolveMod.GetJctInputVars(OutputTextLine, CurrentOurygrtop_Param)
+                            SolveMod.GetJctInputVars(OutputTextLine, CurrentOurygrtop_Param, 0)
                         Case ComponentData.OutputParamGroupEnum.paramGroupPmpSmry, ComponentData.OutputParamGroupEnum.paramGroupPmpTransient
-                            SolveMod.GetPumpSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param)
+                            SolveMod.GetPumpSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param, 0)
                         Case ComponentData.OutputParamGroupEnum.paramGroupValveSmry, ComponentData.OutputParamGroupEnum.paramGroupValveTransient
                             SolveMod.GetValveSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param, Nothing, TimeStep)
                         Case ComponentData.OutputParamGroupEnum.paramGroupHexSmry, ComponentData.OutputParamGroupEnum.paramGroupHexTransient
-                            SolveMod.GetHexSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param)
+                            SolveMod.GetHexSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param, 0)
                         Case ComponentData.OutputParamGroupEnum.paramGroupTankSmry, ComponentData.OutputParamGroupEnum.paramGroupTankTransient
-                            SolveMod.GetTankSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param)
+                            SolveMod.GetTankSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param, 0)
                     End Select
                     For ctr = 1 To numAllSelectedJuncs
                         VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)), OutputTextLine(ctr))
@@ -215,15 +215,15 @@ Partial Module Graphics
                     End With
                     Select Case GroupEnum
                         Case ComponentData.OutputParamGroupEnum.paramGroupJct, ComponentData.OutputParamGroupEnum.paramGroupJctTransient
-                            SolveMod.GetJctOutputVars(OLDVals, CurrentOurygrtop_Param, VRUnitsString,, True, TimeStep,,, CallFromRun)
+                            SolveMod.GetJctOutputVars(OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, True, TimeStep,,, CallFromRun)
                         Case ComponentData.OutputParamGroupEnum.paramGroupPmpSmry, ComponentData.OutputParamGroupEnum.paramGroupPmpTransient
-                            SolveMod.GetPumpSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, , SolveMod.ViscousPumpCorrectionsExist, , TimeStep)
+                            SolveMod.GetPumpSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, SolveMod.ViscousPumpCorrectionsExist, , TimeStep)
                         Case ComponentData.OutputParamGroupEnum.paramGroupValveSmry, ComponentData.OutputParamGroupEnum.paramGroupValveTransient
-                            SolveMod.GetValveSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, , , TimeStep)
+                            SolveMod.GetValveSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, , TimeStep)
                         Case ComponentData.OutputParamGroupEnum.paramGroupHexSmry, ComponentData.OutputParamGroupEnum.paramGroupHexTransient
-                            SolveMod.GetHexSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, , , TimeStep)
+                            SolveMod.GetHexSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, , TimeStep)
                         Case ComponentData.OutputParamGroupEnum.paramGroupTankSmry, ComponentData.OutputParamGroupEnum.paramGroupTankTransient
-                            SolveMod.GetTankSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, , , TimeStep)
+                            SolveMod.GetTankSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, , TimeStep)
                     End Select
                     If OutputParams(CurrentOurygrtop_Param).UsesUnits Then
                         ' This runs only after the values have been fetched, so they are requested

@@ -186,7 +186,7 @@ Partial Module Graphics
                     If IndexFound = 0 Then IndexFound = Ndx1
                     ' A parameter without units counts as valid on its first ID match, so its unit
                     ' text is never compared.
-                    If Not OutputParamArray(ParamID).UsesUnits() Then
+                    If Not OutputParamArray(ParamID).UsesUnits Then
                         ParameterValid = True
                         Exit For
                     End If

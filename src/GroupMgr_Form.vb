@@ -222,11 +222,11 @@ PROC_ERR:
         If mvarCurrentGroup = 0 Then Exit Sub
 
         ' Button2 (No) is the default, so pressing Enter alone does not delete.
-        result = ShowMessage("Are you sure you want to delete the group '" & WkspGroups.Item(mvarCurrentGroup).GroupName & "'?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, 0)
+        result = ShowMessage("Are you sure you want to delete the group '" & WkspGroups.Group(mvarCurrentGroup).GroupName & "'?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, 0)
 
         If result = Windows.Forms.DialogResult.No Then Exit Sub
 
-        DeleteName = WkspGroups.Item(mvarCurrentGroup).GroupName
+        DeleteName = WkspGroups.Group(mvarCurrentGroup).GroupName
         WkspGroups.DeleteGroup(DeleteName, CurrentGroupType)
         ' The group is removed from both managers. Cancel can still bring it back from the copies.
         GroupMasterRegistry.DeleteGroup(DeleteName, CurrentGroupType)

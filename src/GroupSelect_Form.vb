@@ -118,58 +118,58 @@ Friend Class GroupSelect_Form
             .Nodes.Clear()
             For GrpNdx = 1 To WkspGroups.NumGroups
                 ' Only general groups are listed; other group types are skipped entirely.
-                If WkspGroups.Item(GrpNdx).GroupType = Group_Cls.grouptypeEnum.grouptypeGeneral Then
+                If WkspGroups.Group(GrpNdx).GroupType = Group_Cls.grouptypeEnum.grouptypeGeneral Then
                     ' This sets the tag scheme that later handlers depend on. Group 3 is "g3"; its
                     ' category nodes are "g3p0", "g3j0" and "g3s0", and its second pipe is "g3p2".
                     GrpTag = "g" & ToSTR(GrpNdx)
-                    currentNode = .Nodes.Add(GrpTag, WkspGroups.Item(GrpNdx).GroupName)
+                    currentNode = .Nodes.Add(GrpTag, WkspGroups.Group(GrpNdx).GroupName)
                     ' The key passed to Add is not enough: AddNodeToTreeView below finds the
                     ' parent by CStr(currentNode.Tag), and Select reads this Tag.
                     currentNode.Tag = GrpTag
                     'Add Pipes and Nodes Nodes
-                    If WkspGroups.Item(GrpNdx).NumPipes > 0 Then
+                    If WkspGroups.Group(GrpNdx).NumPipes > 0 Then
                         NodeTag = GrpTag & "p0"
-                        NodeText = "Pipes (" & ToSTR(WkspGroups.Item(GrpNdx).NumPipes) & ")"
+                        NodeText = "Pipes (" & ToSTR(WkspGroups.Group(GrpNdx).NumPipes) & ")"
                         childNode = AddNodeToTreeView(Me.TVW_CurrentGroups, CStr(currentNode.Tag), NodeTag, NodeText, -1, Nothing)
                         childNode.Tag = NodeTag
-                        For ObjNdx = 1 To WkspGroups.Item(GrpNdx).NumPipes
+                        For ObjNdx = 1 To WkspGroups.Group(GrpNdx).NumPipes
                             ObjTag = GrpTag & "p" & ToSTR(ObjNdx)
-                            NewIndex = PipeIndexFromTag(WkspGroups.Item(GrpNdx).PipeTag(ObjNdx))
+                            NewIndex = PipeIndexFromTag(WkspGroups.Group(GrpNdx).PipeTag(ObjNdx))
                             ' If the stored pipe tag no longer resolves to a pipe, the raw tag is
                             ' shown so the entry stays visible.
                             If NewIndex > 0 Then
                                 NodeText = PipeObj(NewIndex).NumberAndName(False, 1, False)
                             Else
-                                NodeText = ToSTR(WkspGroups.Item(GrpNdx).PipeTag(ObjNdx))
+                                NodeText = ToSTR(WkspGroups.Group(GrpNdx).PipeTag(ObjNdx))
                             End If
                             subNode = AddNodeToTreeView(Me.TVW_CurrentGroups, CStr(childNode.Tag), ObjTag, NodeText, -1, Nothing)
                         Next ObjNdx
                     End If
-                    If WkspGroups.Item(GrpNdx).NumJcts > 0 Then
+                    If WkspGroups.Group(GrpNdx).NumJcts > 0 Then
                         NodeTag = GrpTag & "j0"
-                        NodeText = "Junctions (" & ToSTR(WkspGroups.Item(GrpNdx).NumJcts) & ")"
+                        NodeText = "Junctions (" & ToSTR(WkspGroups.Group(GrpNdx).NumJcts) & ")"
                         childNode = AddNodeToTreeView(Me.TVW_CurrentGroups, CStr(currentNode.Tag), NodeTag, NodeText, -1, Nothing)
                         childNode.Tag = NodeTag
-                        For ObjNdx = 1 To WkspGroups.Item(GrpNdx).NumJcts
+                        For ObjNdx = 1 To WkspGroups.Group(GrpNdx).NumJcts
                             ObjTag = GrpTag & "j" & ToSTR(ObjNdx)
-                            NewIndex = JctIndexFromTag(WkspGroups.Item(GrpNdx).JctTag(ObjNdx))
+                            NewIndex = JctIndexFromTag(WkspGroups.Group(GrpNdx).JctTag(ObjNdx))
                             ' Same fallback for junctions whose tag no longer resolves.
                             If NewIndex > 0 Then
                                 NodeText = JctObj(NewIndex).NumberAndName(False, 1, False)
                             Else
-                                NodeText = ToSTR(WkspGroups.Item(GrpNdx).JctTag(ObjNdx))
+                                NodeText = ToSTR(WkspGroups.Group(GrpNdx).JctTag(ObjNdx))
                             End If
                             subNode = AddNodeToTreeView(Me.TVW_CurrentGroups, CStr(childNode.Tag), ObjTag, NodeText, -1, Nothing)
                         Next ObjNdx
                     End If
-                    If WkspGroups.Item(GrpNdx).NumSubGroups > 0 Then
+                    If WkspGroups.Group(GrpNdx).NumSubGroups > 0 Then
                         NodeTag = GrpTag & "s0"
-                        NodeText = "Subgroups (" & ToSTR(WkspGroups.Item(GrpNdx).NumSubGroups) & ")"
+                        NodeText = "Subgroups (" & ToSTR(WkspGroups.Group(GrpNdx).NumSubGroups) & ")"
                         childNode = AddNodeToTreeView(Me.TVW_CurrentGroups, CStr(currentNode.Tag), NodeTag, NodeText, -1, Nothing)
                         childNode.Tag = NodeTag
-                        For ObjNdx = 1 To WkspGroups.Item(GrpNdx).NumSubGroups
+                        For ObjNdx = 1 To WkspGroups.Group(GrpNdx).NumSubGroups
                             ObjTag = GrpTag & "s" & ToSTR(ObjNdx)
-                            NodeText = WkspGroups.Item(GrpNdx).SubGroupName(ObjNdx)
+                            NodeText = WkspGroups.Group(GrpNdx).SubGroupName(ObjNdx)
                             subNode = AddNodeToTreeView(Me.TVW_CurrentGroups, CStr(childNode.Tag), ObjTag, NodeText, -1, Nothing)
                         Next ObjNdx
                     End If

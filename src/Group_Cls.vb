@@ -605,33 +605,33 @@ Friend Class Group_Cls
 
         'get the name
         Index = 1
-        GetStringData(DataString, Index, sepTypeComma, StringData)
+        GetStringData(DataString, Index, sepTypeEnum.SepTypeComma, StringData, Dummy)
         GroupName = AddFluidComma(StringData)
 
         'get and add pipes
-        GetIntegerData(DataString, Index, sepTypeComma, IntegerData, VarType.Integer)
+        GetIntegerData(DataString, Index, sepTypeEnum.SepTypeComma, IntegerData, Dummy)
         For Count = 1 To IntegerData
-            GetIntegerData(DataString, Index, sepTypeComma, Scratch, VarType.Integer)
+            GetIntegerData(DataString, Index, sepTypeEnum.SepTypeComma, Scratch, Dummy)
             AddPipe(Scratch)
         Next
 
         'get and add jcts
-        GetIntegerData(DataString, Index, sepTypeComma, IntegerData, VarType.Integer)
+        GetIntegerData(DataString, Index, sepTypeEnum.SepTypeComma, IntegerData, Dummy)
         For Count = 1 To IntegerData
-            GetIntegerData(DataString, Index, sepTypeComma, Scratch, VarType.Integer)
+            GetIntegerData(DataString, Index, sepTypeEnum.SepTypeComma, Scratch, Dummy)
             AddJct(Scratch)
         Next
 
         'get an add sub groups
-        GetIntegerData(DataString, Index, sepTypeComma, IntegerData, VarType.Integer)
+        GetIntegerData(DataString, Index, sepTypeEnum.SepTypeComma, IntegerData, Dummy)
         For Count = 1 To IntegerData
-            GetStringData(DataString, Index, sepTypeComma, StringData)
+            GetStringData(DataString, Index, sepTypeEnum.SepTypeComma, StringData, Dummy)
             StringData = AddFluidComma(StringData)
             AddSubGroup(StringData)
         Next Count
 
         IntegerData = 0
-        GetIntegerData(DataString, Index, sepTypeComma, IntegerData, VarType.Integer)
+        GetIntegerData(DataString, Index, sepTypeEnum.SepTypeComma, IntegerData, Dummy)
         ' Only a positive fluid type is kept; otherwise FwCodeCode is used.
         If IntegerData > 0 And Dummy = 0 Then
             'enumGroupFluidType fluid_dead
@@ -640,7 +640,7 @@ Friend Class Group_Cls
             mvarFluidType = FwCodeCode
         End If
 
-        GetIntegerData(DataString, Index, sepTypeComma, IntegerData, VarType.Integer)
+        GetIntegerData(DataString, Index, sepTypeEnum.SepTypeComma, IntegerData, Dummy)
         ' A negative value keeps the current GroupType.
         If IntegerData >= 0 And Dummy = 0 Then GroupType = IntegerData
         ' Fluid_Dead never survives a load; it becomes General.

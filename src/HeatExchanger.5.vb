@@ -29,17 +29,17 @@ Partial Friend Class HeatExchanger
 
             ' Only these three loss types get a name. Any other LossType adds no cell.
             Case JunctionCommon.JncParamPos.HT_TYPE_OF_LOSS
-                If LossType = GlobalDeclarations.LossTypeEnum.KFactor Then
+                If LossType = lossModelEnum.lossModelKConstant Then
                     ClipSB.Append(vbTab & "K Factor")
-                ElseIf LossType = GlobalDeclarations.LossTypeEnum.kVariable Then
+                ElseIf LossType = lossModelEnum.lossModelKVariable Then
                     ClipSB.Append(vbTab & "K Variable")
-                ElseIf LossType = GlobalDeclarations.LossTypeEnum.ResistanceCurve Then
+                ElseIf LossType = lossModelEnum.lossModelPolynomial Then
                     ClipSB.Append(vbTab & "Resistance Curve")
                 End If
 
             Case JunctionCommon.JncParamPos.HT_USER_LOSS
                 Select Case LossType
-                    Case GlobalDeclarations.LossTypeEnum.KFactor
+                    Case lossModelEnum.lossModelKConstant
                         ' A K factor of zero or below is shown as a blank cell, not as 0.
                         If mvarUserLossValue > 0 Then
                             ClipSB.Append(vbTab & CommonStrings.ToSTR(mvarUserLossValue))
@@ -48,16 +48,16 @@ Partial Friend Class HeatExchanger
                         End If
                     ' Loss types with a flow-dependent K show "Variable" in place of a number.
                     ' Loss types not listed here add no cell.
-                    Case GlobalDeclarations.LossTypeEnum.kVariable, GlobalDeclarations.LossTypeEnum.ResistanceCurve, GlobalDeclarations.LossTypeEnum.VelocDependentLoss
+                    Case lossModelEnum.lossModelKVariable, lossModelEnum.lossModelPolynomial, lossModelEnum.lossModelHexTubes
                         ClipSB.Append(vbTab & "Variable")
                 End Select
             Case JunctionCommon.JncParamPos.HT_FLOW_TYPE_OR_PRESS_LOSS
                 Select Case LossType
-                    Case GlobalDeclarations.LossTypeEnum.kOff, GlobalDeclarations.LossTypeEnum.KFactor, GlobalDeclarations.LossTypeEnum.VelocDependentLoss
+                    Case GlobalDeclarations.LossTypeEnum.kOff, lossModelEnum.lossModelKConstant, lossModelEnum.lossModelHexTubes
                         ' Four blank cells match the flow pair plus the loss pair that the
                         ' variable loss types produce.
                         ClipSB.Append(vbTab & vbTab & vbTab & vbTab)
-                    Case GlobalDeclarations.LossTypeEnum.kVariable, GlobalDeclarations.LossTypeEnum.ResistanceCurve
+                    Case lossModelEnum.lossModelKVariable, lossModelEnum.lossModelPolynomial
                         If FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VOLFLOW Then
                             ClipSB.Append(vbTab & "Vol. Flow Rate")
                             ClipSB.Append(vbTab & Units_Mod.GetCustomDisplayUnit(VOLFLOWRATE_UNITS, FlowUnits).Trim)
@@ -72,9 +72,9 @@ Partial Friend Class HeatExchanger
                         End If
                         ' The second pair of cells holds the dependent quantity. K is
                         ' dimensionless, so its units cell reads "None".
-                        If LossType = GlobalDeclarations.LossTypeEnum.kVariable Then
+                        If LossType = lossModelEnum.lossModelKVariable Then
                             ClipSB.Append(vbTab & "K" & vbTab & "None")
-                        ElseIf LossType = GlobalDeclarations.LossTypeEnum.ResistanceCurve Then
+                        ElseIf LossType = lossModelEnum.lossModelPolynomial Then
                             ' Head loss is a height, so it uses Length units. Every other
                             ' PressureType is shown as a pressure.
                             If PressureType = GlobalDeclarations.PressType.HeadLoss Then
@@ -89,11 +89,11 @@ Partial Friend Class HeatExchanger
 
             Case JunctionCommon.JncParamPos.HT_CURVE_FIT_TYPE
                 Select Case LossType
-                    Case GlobalDeclarations.LossTypeEnum.kOff, GlobalDeclarations.LossTypeEnum.KFactor, GlobalDeclarations.LossTypeEnum.VelocDependentLoss
+                    Case GlobalDeclarations.LossTypeEnum.kOff, lossModelEnum.lossModelKConstant, lossModelEnum.lossModelHexTubes
                         ' Five blank cells match the five constant cells that the variable loss
                         ' types produce.
                         ClipSB.Append(vbTab & vbTab & vbTab & vbTab & vbTab)
-                    Case GlobalDeclarations.LossTypeEnum.kVariable, GlobalDeclarations.LossTypeEnum.ResistanceCurve
+                    Case lossModelEnum.lossModelKVariable, lossModelEnum.lossModelPolynomial
                         ' A CurveFitType of -2 is shown the same way as Polynomial1. Either way
                         ' exactly five cells are added.
                         If CurveFitType = GlobalDeclarations.CurveFitEnum.Polynomial1 Or CurveFitType = -2 Then
@@ -345,7 +345,7 @@ Partial Friend Class HeatExchanger
             Case JunctionCommon.JncParamPos.HT_ABSOLUTE_TIME_FLAG
                 If ComponentData.ShowTransientFeatures Then
                     ' Every value other than RelativeToStartTime is shown as event-relative.
-                    If AbsoluteTime = GlobalDeclarations.TAbsoluteTimeEnum.RelativeToStartTime Then
+                    If AbsoluteTime = TRANS_INIT_TIME Then
                         ClipSB.Append(vbTab & "Start Time")
                     Else
                         ClipSB.Append(vbTab & "Event")

@@ -11,16 +11,16 @@ Partial Friend Class HeatExchanger
         Select Case ModelDataID
             Case Junction.ModelDataEnum.mDHeatLossType
                 ' A loss type outside these three returns Nothing rather than a label.
-                If LossType = GlobalDeclarations.LossTypeEnum.lsConstK Then
+                If LossType = lossModelEnum.lossModelKConstant Then
                     Return "K Factor"
-                ElseIf LossType = GlobalDeclarations.LossTypeEnum.lsVariableK Then
+                ElseIf LossType = lossModelEnum.lossModelKVariable Then
                     Return "K Variable"
-                ElseIf LossType = GlobalDeclarations.LossTypeEnum.lsCurve Then
+                ElseIf LossType = lossModelEnum.lossModelPolynomial Then
                     Return "Resistance Curve"
                 End If
             Case Junction.ModelDataEnum.mDHeatLossValue
                 Select Case LossType
-                    Case GlobalDeclarations.LossTypeEnum.lsConstK
+                    Case lossModelEnum.lossModelKConstant
                         ' Zero or a negative K counts as not entered and shows "Undefined".
                         If mvarUserLossValue > 0 Then
                             Return CommonStrings.ToSTR(mvarUserLossValue)
@@ -28,7 +28,7 @@ Partial Friend Class HeatExchanger
                             Return "Undefined"
                         End If
                     ' These types have no single number, so only the word is shown.
-                    Case GlobalDeclarations.LossTypeEnum.lsVariableK, GlobalDeclarations.LossTypeEnum.lsCurve, 4
+                    Case lossModelEnum.lossModelKVariable, lossModelEnum.lossModelPolynomial, 4
                         Return "Variable"
                 End Select
             Case Junction.ModelDataEnum.mDHeatFlowNature
@@ -52,9 +52,9 @@ Partial Friend Class HeatExchanger
                             tempStr &= "Reynolds No."
                         End If
                         tempStr &= ControlChars.NewLine & "Loss: "
-                        If LossType = GlobalDeclarations.LossTypeEnum.lsVariableK Then
+                        If LossType = lossModelEnum.lossModelKVariable Then
                             tempStr &= "K"
-                        ElseIf LossType = GlobalDeclarations.LossTypeEnum.lsCurve Then
+                        ElseIf LossType = lossModelEnum.lossModelPolynomial Then
                             ' Curves given as head use the head unit list. All other pressure
                             ' types use the pressure unit list.
                             If PressureType = GlobalDeclarations.PressureTypeEnum.TYPE_HGL Then

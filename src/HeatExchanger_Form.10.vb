@@ -241,7 +241,7 @@ Partial Friend Class HeatExchanger_Form
             NumSaveDAIDs = .NumDesignAlerts 'save the present (junction-specific) design alert settings of the junction
             ReDim SaveDAIDs(NumSaveDAIDs)
             For Num = 1 To .NumDesignAlerts
-                SaveDAIDs(Num) = .DesignAlertID(Num)
+                SaveDAIDs(Num) = .DesignAlertSetID(Num)
             Next Num
             ' Refilling the list resets its checks. Only alerts of version 2 or higher are checked
             ' again below, although all IDs are kept in SaveDAIDs.
@@ -249,7 +249,7 @@ Partial Friend Class HeatExchanger_Form
             'load just the junction specific design alerts
             For Num = 1 To .NumDesignAlerts
                 If .DesignAlertVersion(Num) >= 2 Then 'these are more user selectable (turned on/off)
-                    Dim indx As Integer = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .DesignAlertID(Num))
+                    Dim indx As Integer = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .DesignAlertSetID(Num))
                     ' An alert ID that is not in the refilled list is skipped.
                     If indx >= 0 Then
                         LST_DesignAlerts.SetItemChecked(indx, True)

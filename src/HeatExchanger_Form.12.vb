@@ -452,7 +452,7 @@ Partial Friend Class HeatExchanger_Form
         If CurrentJctIndex > 0 Then
             With JctObj(CurrentJctIndex)
                 For daIndex = 1 To .NumDesignAlerts
-                    listIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(daIndex))
+                    listIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(daIndex))
 
                     ' IDs that no longer have an entry in the refilled list are skipped.
                     If Not listIndex < 0 Then LST_DesignAlerts.SetItemChecked(listIndex, True)

@@ -142,7 +142,7 @@ Partial Class HeatExchanger_Form
 
             ' Row 0 is the only fixed header row. Row 1 is the first data row, shaded with the
             ' control colour to show it is filled from the settings.
-            .Rows.Fixed = 1
+            .FixedRows = 1
 
             .Cell(CellPropertySettings.flexcpBackColor, 1, 1, 1, .Cols - 1) = System.Drawing.SystemColors.Control
             ' The first transient entry always starts at 0.

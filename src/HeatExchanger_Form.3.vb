@@ -445,7 +445,7 @@ Partial Friend Class HeatExchanger_Form
 			TempRawDataObj = Nothing
 			TempRawDataObj = New RawDataSet
 			FormJctObj.RawDataFileName = "None"
-			RDS = ComponentData.CustomJctObj(CustomIndex).Item(1).BuildDataSetData(True)
+			RDS = ComponentData.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
 			Call TempRawDataObj.ParseDataSetData(RDS, 1, True)
 			TempRawDataObj.RefKey = "None"
 			

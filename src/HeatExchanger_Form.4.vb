@@ -248,7 +248,7 @@ Err_:
         Dim obj As PipeMaterial
         ' A material value of 0 or less adds no sizes.
         If iMaterial > 0 Then
-            obj = ComponentData.PipeMaterialList.Item(iMaterial)
+            obj = ComponentData.PipeMaterialList(iMaterial)
             For i = 1 To obj.NumSizes
                 ' Each item's value is the 1-based size index, which Load_User_PipeTypes and the
                 ' type handler use to look up PipeMaterialList.
@@ -281,7 +281,7 @@ Err_:
 
         Dim obj As PipeSize
         If iMaterial > 0 And iSize > 0 Then
-            obj = ComponentData.PipeMaterialList.Item(iMaterial).PipeSize(iSize)
+            obj = ComponentData.PipeMaterialList(iMaterial).PipeSize(iSize)
             For i = 1 To obj.NumTypes
                 Me.CMB_Type.RENVEVIAListAdd(obj.PipeType(i).Name, i)
             Next
@@ -368,7 +368,7 @@ Err_:
 
         If iType > 0 Then
 
-            pipetype = ComponentData.PipeMaterialList.Item(iMaterial).PipeSize(iSize).PipeType(iType)
+            pipetype = ComponentData.PipeMaterialList(iMaterial).PipeSize(iSize).PipeType(iType)
             Me.TXT_InnerDiameter.Text = ""
             Call Load_Diameter_Units(Me.CMB_InnerDiameterUnits)
             b = Change_ComboBox_ListIndex(Me.CMB_InnerDiameterUnits, ComponentData.ParameterData.PreferredUnits(eParameterDataType.DiameterLarge), False, False, False)

@@ -55,7 +55,7 @@ Partial Module ImpulseImport
                 'NOTE: ThisIsATempJunction attribute should only be set when the JunctionObject that we are assigning name values to
                 '   has not been previously defined
                 If .SpecificJunctionType IsNot Nothing Then
-                    .AddPipe(0)
+                    .AddPipe(0, 0)
                     .SpecificJunctionType.NumJctTypePipes = 0
                 End If
             End If
@@ -69,7 +69,7 @@ Partial Module ImpulseImport
                 If .ThisIsATempObj = False Then
                     AddPipeResult = .AddPipe(ChildJctNum, 0, False)
                 Else
-                    .AddPipe(ChildJctNum)
+                    .AddPipe(ChildJctNum, 0)
                     If .SpecificJunctionType IsNot Nothing Then
                         ' After the loop this equals NumPipes, because JctNumber still holds the
                         ' pipe count.

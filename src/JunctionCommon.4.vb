@@ -93,7 +93,7 @@ Friend Partial Class JunctionCommon
                                 ' ambient at the elevation of its first event location.
                                 ' TransValue stays -1 for absolute or non-pressure units.
                                 Dim ElevationValue As Single = PipeElevationFeet(.EventFirstLocation(0))
-                                TransValue = GetPAmbientAt(PressureAmbientLocationEnum.PressureAmbientExternalAir, , , ElevationValue)
+                                TransValue = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, , , ElevationValue)
                             End If
                         End If
                         ' The general conversion runs first. The valve and exchanger calls
@@ -131,7 +131,7 @@ Friend Partial Class JunctionCommon
                         If IsUnitsInFamily(ResultUnits, .TransientData(1).YUnits) Then
                             If Not IsPressAbsolute(.TransientData(1).YUnits) Then
                                 Dim ElevationValue As Single = PipeElevationFeet(.EventFirstLocation(1))
-                                TransValue = GetPAmbientAt(PressureAmbientLocationEnum.PressureAmbientExternalAir, , , ElevationValue)
+                                TransValue = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, , , ElevationValue)
                             End If
                         End If
                         .TransientData(1).SetupArraysInSolverUnits(, , TransValue, LocalJctIndex:=JctIndex)
@@ -171,7 +171,7 @@ Friend Partial Class JunctionCommon
                                             ' Static and stagnation events use ambient at the
                                             ' pipe elevation of the event location, not the
                                             ' external-air ambient used for reservoir events.
-                                            TransValue = GetPAmbientAt(PressureAmbientLocationEnum.PressureAmbientPipeElevation, mvarEventFirstObjectIndex(TransIndex), .EventFirstLocation(TransIndex))
+                                            TransValue = GetPAmbientAt(PressureAmbientLocationEnum.UsePipeIndex, mvarEventFirstObjectIndex(TransIndex), .EventFirstLocation(TransIndex))
                                         End If
                                     End If
                                     ' With TransValue at -1 no ambient correction is applied,
@@ -185,7 +185,7 @@ Friend Partial Class JunctionCommon
                                     If IsUnitsInFamily(ResultUnits, .EventValueUnits(TransIndex)) Then
                                         If Not IsPressAbsolute(.EventValueUnits(TransIndex)) Then
                                             Dim ElevationValue As Single = JctObj(mvarEventFirstObjectIndex(TransIndex)).PipeElevationFeet(.EventFirstLocation(TransIndex))
-                                            TransValue = GetPAmbientAt(PressureAmbientLocationEnum.PressureAmbientExternalAir, , , ElevationValue)
+                                            TransValue = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, , , ElevationValue)
                                         End If
                                     End If
                                     mvarEventValueSolver(TransIndex) = Units_Mod.ConvertPressure(.EventValue(TransIndex), .EventValueUnits(TransIndex), Units_Mod.UnitFamily(UnitsType.unitsPressPSI).BaseUnit, TransValue)

@@ -36,7 +36,7 @@ Partial Class JunctionCommon
         Dim CurrentIntegerValue As Integer
         Dim CurrentStringValue As String
 
-        Retval = chngerrNone
+        Retval = ChangeObjErrorEnum.chngerrNone
 
         Select Case PrameterID
 
@@ -57,12 +57,12 @@ Partial Class JunctionCommon
 
                     Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
 
-                    If (Retval = chngerrNone) Then
+                    If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                         'Make sure that the units are valid before changing the current value
                         If (UnitsExist(mvarElevationUnits) = True) Then
                             Elevation = CurrentSingleValue
                         Else
-                            Retval = chngerrParamNoUnits
+                            Retval = ChangeObjErrorEnum.chngerrParamNoUnits
                         End If
                     End If
                 ElseIf (JctType = 2) Then
@@ -70,17 +70,17 @@ Partial Class JunctionCommon
                     CurrentSingleValue = mvarElevation
                     Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
 
-                    If (Retval = chngerrNone) Then
+                    If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                         'Make sure that the units are valid before changing the current value
                         If (UnitsExist(mvarElevationUnits) = True) Then
                             Elevation = CurrentSingleValue
                         Else
-                            Retval = chngerrParamNoUnits
+                            Retval = ChangeObjErrorEnum.chngerrParamNoUnits
                         End If
                     End If
 
                 Else
-                    Retval = chngerrParamConflict
+                    Retval = ChangeObjErrorEnum.chngerrParamConflict
                 End If
 
             Case ComponentData.ChangeParamsEnum.prmPipeDesignFctHT
@@ -98,11 +98,11 @@ Partial Class JunctionCommon
                 If ((SecondElevationUsed) And (JctType <> 2)) Then
                     CurrentSingleValue = mvarElevationOut
                     Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
-                    If (Retval = chngerrNone) Then
+                    If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                         ElevationOut = CurrentSingleValue
                     End If
                 Else
-                    Retval = chngerrParamConflict
+                    Retval = ChangeObjErrorEnum.chngerrParamConflict
                 End If
 
             Case ComponentData.ChangeParamsEnum.prmPipeDesignFct
@@ -110,11 +110,11 @@ Partial Class JunctionCommon
                 CurrentSingleValue = DesignFactor
                 Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
 
-                If (Retval = chngerrNone) Then
+                If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                     If (CurrentSingleValue > 0) Then
                         DesignFactor = CurrentSingleValue
                     Else
-                        Retval = chngerrParamValueInvalid
+                        Retval = ChangeObjErrorEnum.chngerrParamValueInvalid
                     End If
 
                 End If
@@ -125,12 +125,12 @@ Partial Class JunctionCommon
                 If (CurrentIntegerValue <> -1) And (JctType <> 11) Then
                     Call ChangeIntegerValue(ChangeCode, NewIntParam, CurrentIntegerValue, Retval)
                 Else
-                    Retval = chngerrParamValueInvalid
+                    Retval = ChangeObjErrorEnum.chngerrParamValueInvalid
                 End If
 
-                If (Retval = chngerrNone) Then
+                If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                     Retval = mvarInternalType.ChangeJctSpecificParams(PrameterID, ChangeCode, NewSingleParam, CurrentIntegerValue, NewStringParam)
-                    If (Retval = chngerrNone) Then
+                    If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                         SpecialCondition = CurrentIntegerValue
                     End If
                 End If
@@ -141,7 +141,7 @@ Partial Class JunctionCommon
                 Call ChangeStringValue(ChangeCode, NewStringParam, CurrentStringValue, Retval)
 
 
-                If (Retval = chngerrNone) Then
+                If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                     Name = CurrentStringValue
 
                     If (IsTextShownOnWksp(2) = False) Then
@@ -149,7 +149,7 @@ Partial Class JunctionCommon
                     End If
                     Call UpdateJctLabel(True)
                 Else
-                    Retval = chngerrParamValueInvalid
+                    Retval = ChangeObjErrorEnum.chngerrParamValueInvalid
                 End If
 
             Case ComponentData.ChangeParamsEnum.prmPipeInitialGuessFlowrate
@@ -167,12 +167,12 @@ Partial Class JunctionCommon
                 CurrentSingleValue = InitialPressure
                 Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
 
-                If (Retval = chngerrNone) Then
+                If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                     'Make sure that the units are valid before changing the current value
                     If (UnitsExist(InitialPressureUnits) = True) Then
                         InitialPressure = CurrentSingleValue
                     Else
-                        Retval = chngerrParamValueInvalid
+                        Retval = ChangeObjErrorEnum.chngerrParamValueInvalid
                     End If
                 End If
 
@@ -190,12 +190,12 @@ Partial Class JunctionCommon
                 CurrentSingleValue = InitialTemperature
                 Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
 
-                If (Retval = chngerrNone) Then
+                If (Retval = ChangeObjErrorEnum.chngerrNone) Then
                     'Make sure that the units are valid before changing the current value
                     If (UnitsExist(InitialTemperatureUnits) = True) Then
                         InitialTemperature = CurrentSingleValue
                     Else
-                        Retval = chngerrParamValueInvalid
+                        Retval = ChangeObjErrorEnum.chngerrParamValueInvalid
                     End If
                 End If
 
@@ -243,9 +243,9 @@ Partial Class JunctionCommon
 
         'Copy Max Cost Groups
         mvarNumMaxCostGps = 0   'need to initialize the counters
-        Call SetMaxCostGroup(optobjCostTypeMaterial, OtherComp.GetMaxCostGroup(optobjCostTypeMaterial))
-        Call SetMaxCostGroup(optobjCostTypeInstallation, OtherComp.GetMaxCostGroup(optobjCostTypeInstallation))
-        Call SetMaxCostGroup(optobjCostTypeMaintenance, OtherComp.GetMaxCostGroup(optobjCostTypeMaintenance))
+        Call SetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial, OtherComp.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial))
+        Call SetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation, OtherComp.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation))
+        Call SetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance, OtherComp.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance))
         ServiceUnits = OtherComp.ServiceUnits
         ServiceStart = OtherComp.ServiceStart
         ServiceEnd = OtherComp.ServiceEnd

@@ -584,10 +584,10 @@ Try_Next_Enums:
         'cycle through the valves and find its index
         With AddLossMgr
             For I = 1 To .count
-                If .get_AddLossItem(I).Category = FittingLossItem.addlossCatEnum.addlossCatValve Then
+                If .AddLossItem(I).Category = FittingLossItem.addlossCatEnum.addlossCatValve Then
                     ' Both sides are upper-cased, so the match ignores case, and the first valve
                     ' with that display name wins.
-                    If ToUpperAFT(.get_AddLossItem(I).GetDisplayName(FittingLossItem.CustomNameOptionEnum.useMaxLength, True)) = ToUpperAFT(ValveName) Then
+                    If ToUpperAFT(.AddLossItem(I).GetDisplayName(FittingLossItem.CustomNameOptionEnum.useMaxLength, True)) = ToUpperAFT(ValveName) Then
                         VlvDBType = I
                         Exit Function
                     End If

@@ -73,13 +73,13 @@ Partial Friend Class MDI_Form
             
             If Math.Abs(Version1Toolbar1) > Math.Abs(Version2Toolbar1) Then
 				If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("The Builtin toolbar is newer")
-				NewTBName = BuildFilePath(DefaultTBName)
+				NewTBName = BuildFilePath(DefaultTBName, 1)
 				NewTBName = CustomToolbarFileName
 				Kill(NewTBName)
 			End If
 		Else
 			If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("BuildFilePath DefaultTBName -> " & DefaultTBName)
-			NewTBName = BuildFilePath(DefaultTBName)
+			NewTBName = BuildFilePath(DefaultTBName, 1)
 			If ViewerVersion Then NewTBName = ""
             
             If FileExists(NewTBName) Then
@@ -176,12 +176,12 @@ Partial Friend Class MDI_Form
 	Friend Sub MNU_AnalysisRun()
 
         If Not ModelReady Then
-            AutoConnectAll()
+            AutoConnectAll(False)
         End If
 
         If OnlyObjectsIncomplete() Then
             If FORMMenus.tb_View_ShowObjectStatus.Pressed Then
-                MNU_ViewShowDefine()
+                MNU_ViewShowDefine(True)
             Else
                 ShowObjStatus(False)
             End If
@@ -221,7 +221,7 @@ Partial Friend Class MDI_Form
             ' ModelReady is checked again after the checklist update above.
             If Not ModelReady Then
                 If Not ModelDefinedOtherThanPipesJcts() Then
-                    MNU_ViewUndefined()
+                    MNU_ViewUndefined(Me)
                     Exit Sub
                 Else
                     'If automated sizing is enabled and not defined dont prompt
@@ -271,7 +271,7 @@ Partial Friend Class MDI_Form
 
         ' Look through the solution utils to see if there is a selected study.
         If SolutionUtilitiesData Is Nothing OrElse SolutionUtilitiesData.ParametricStudyManager Is Nothing OrElse SolutionUtilitiesData.ParametricStudyManager.SelectedStudy Is Nothing Then
-            Process.Start(BuildFilePath("ParametricDataViewer.exe"))
+            Process.Start(BuildFilePath("ParametricDataViewer.exe", 1))
         Else
             ' For a selected study named "Pump" with index 2, this gives "Pump_2.Parametric" under
             ' the SOLUTION_PARAMETRIC folder.
@@ -281,9 +281,9 @@ Partial Friend Class MDI_Form
             ' argument.
             If Not String.IsNullOrWhiteSpace(filePath) AndAlso System.IO.File.Exists(filePath) Then
                 ' The path is quoted so that spaces in it stay a single command-line argument.
-                Process.Start(BuildFilePath("ParametricDataViewer.exe"), """" & filePath & """")
+                Process.Start(BuildFilePath("ParametricDataViewer.exe", 1), """" & filePath & """")
             Else
-                Process.Start(BuildFilePath("ParametricDataViewer.exe"))
+                Process.Start(BuildFilePath("ParametricDataViewer.exe", 1))
             End If
         End If
 	End Sub

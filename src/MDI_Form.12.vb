@@ -218,7 +218,7 @@ Partial Friend Class MDI_Form
         Select Case PrimaryWindowActive
             Case PrimaryWindowEnum.WORKSPACE_WINDOW
                 PreventGraphAnnotationConstituentObjsFromCopying()
-                FORMWorkspace.DiagramWS.AFTBoundsCompute()
+                FORMWorkspace.DiagramWS.AFTBoundsCompute(True)
                 ' Selection bounds are saved before the copy so a later paste can use them.
                 LastCopySelectionBounds = FORMWorkspace.DiagramWS.AFTBoundsSelectedAll.Copy()
                 WorkspaceCopy()

@@ -430,7 +430,7 @@ Partial Friend Class MDI_Form
 		'Clear data structures
 		ClearModelObjects()
 
-		ClearOutputWindows()
+		ClearOutputWindows(False)
 
 		'delete .ptp file of the current project path. (if project is locked)
 		Try
@@ -454,7 +454,7 @@ Partial Friend Class MDI_Form
 		SetupNewProject()
 		ScenarioMgrControl1.initialize()
 		FORMWorkspace.ClearLastView()
-		InitializeLayers()
+		InitializeLayers(True)
 		WorkspaceLayers.AnimLayerVisibleCheck()
 
 	End Sub
@@ -504,7 +504,7 @@ Partial Friend Class MDI_Form
 
 		' Workspace initialization
 		ClearModelObjects()
-		ClearOutputWindows()
+		ClearOutputWindows(False)
 
 		Try
 			Dim deleteFile = ProjectPathNameLocked(ProjectPathName) 'path name of file to be deleted
@@ -519,7 +519,7 @@ Partial Friend Class MDI_Form
 		SetupNewProject()
 		ScenarioMgrControl1.initialize()
 		FORMWorkspace.ClearLastView()
-		InitializeLayers()
+		InitializeLayers(True)
 
 		Dim OpenPreview As New OpenPreview_Form()
 		OpenPreview.StartPosition = FormStartPosition.Manual
@@ -710,10 +710,10 @@ Partial Friend Class MDI_Form
 		End Select
 		FileString = "Examples\" & HelpFileName
 
-		FullPathName = BuildFilePath(FileString)
+		FullPathName = BuildFilePath(FileString, 1)
 		' The Examples subfolder is checked first, then the application folder.
 		If Not FileExists(FullPathName) Then
-			FullPathName = BuildFilePath(HelpFileName)
+			FullPathName = BuildFilePath(HelpFileName, 1)
 		End If
 		If FileExists(FullPathName) Then
 			Exit Sub
@@ -742,7 +742,7 @@ Partial Friend Class MDI_Form
 				Case unitsystemEnum.unitsystemSI
 					FileString = AppNameVer & " Slurry Modules Guide Metric.pdf"
 			End Select
-			FullPathName = BuildFilePath(FileString)
+			FullPathName = BuildFilePath(FileString, 1)
 			Success = LaunchApp(FullPathName)
 		End If
 

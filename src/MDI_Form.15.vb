@@ -381,11 +381,11 @@ Partial Friend Class MDI_Form
         ' Both maximum indexes at zero means no pipes or junctions exist.
         If MaxPipeIndex = 0 And MaxJctIndex = 0 Then
             MyString = "There are no pipe or junction objects on the Workspace."
-            ShowMessage(MyString, , MessageBoxIcon.Warning, Me)
+            ShowMessage(MyString, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
         ElseIf AreAllObjDefined() Then
             Me(3) = True
             MyString = "All pipe and junction objects are defined."
-            ShowMessage(MyString, , MessageBoxIcon.Information, Me)
+            ShowMessage(MyString, MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
         Else
             SetActiveForm(FORMWorkspace)
 

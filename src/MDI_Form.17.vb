@@ -104,7 +104,7 @@ Partial Friend Class MDI_Form
 				TransferEPAForm.Initialize("Import")
 				TransferEPAForm.ShowDialog(Me)
 			Else
-				ShowMessage("Import will only work in the base scenario and the model must have no existing pipes or junctions.", , MessageBoxIcon.Exclamation, Me)
+				ShowMessage("Import will only work in the base scenario and the model must have no existing pipes or junctions.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 			End If
 	End Sub
 	Private Sub MNU_File_ExportEPA()
@@ -116,17 +116,17 @@ Partial Friend Class MDI_Form
 				TransferEPAForm.Initialize("Export")
 				TransferEPAForm.ShowDialog(Me)
 			Else
-				ShowMessage("You need Pipes and Junctions to export to EPANET.", , MessageBoxIcon.Exclamation, Me)
+				ShowMessage("You need Pipes and Junctions to export to EPANET.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 			End If
 		Else
-			ShowMessage("You need Pipes and Junctions to export to EPANET.", , MessageBoxIcon.Exclamation, Me)
+			ShowMessage("You need Pipes and Junctions to export to EPANET.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 		End If
 	End Sub
 	Private Sub MNU_File_TransferPipeLayout(ByVal TransferPipeLayoutFormUsage As TransferPipeLayout_Form.FormUsageEnum)
 		Dim ProceedWithImport As Boolean
 		' Only demo options A and FlipSiphon are blocked. No demo and other demo options continue.
 		If DemoType = DemoOptionEnum.demooptionA Or DemoType = DemoOptionEnum.demooptionFlipSiphon Then  'this should not be available
-			ShowMessage(AFTAppName & " only allows exporting in Demo Option 2.", , MessageBoxIcon.Exclamation, Me)
+			ShowMessage(AFTAppName & " only allows exporting in Demo Option 2.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 			Exit Sub
 		End If
 
@@ -141,7 +141,7 @@ Partial Friend Class MDI_Form
 			' Shown modeless, unlike the EPANET transfer form.
 			TransferPipeLayoutForm.Show(Me)
 		Else
-			ShowMessage("Import will only work in the base scenario.", , MessageBoxIcon.Exclamation, Me)
+			ShowMessage("Import will only work in the base scenario.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 		End If
 	End Sub
 	Private Sub MNU_File_PrintNFPA()
@@ -165,7 +165,7 @@ Partial Friend Class MDI_Form
 				Filenamestr = AppNameVer & " Quick Start Metric.pdf"
 		End Select
 
-		APPPathstr = BuildFilePath(Filenamestr)
+		APPPathstr = BuildFilePath(Filenamestr, 1)
 		Call LaunchApp(APPPathstr)
 
 	End Sub
@@ -185,7 +185,7 @@ Partial Friend Class MDI_Form
 					Filenamestr = AppNameVer & " Modules Guide Metric.pdf"
 			End Select
 
-			APPPathstr = BuildFilePath(Filenamestr)
+			APPPathstr = BuildFilePath(Filenamestr, 1)
 			Call LaunchApp(APPPathstr)
 		End If
 
@@ -391,7 +391,7 @@ Partial Friend Class MDI_Form
 			SelectedObjs.SelectionMoved(UndoRedoMgr.ActionSetTypeEnum.actionSetFlipVertex)
 
 			If PipeBad Then
-				ShowMessage("One or more pipes cannot flip vertices. Pipes must be orthogonal to the workspace grid.", , MessageBoxIcon.Warning)
+				ShowMessage("One or more pipes cannot flip vertices. Pipes must be orthogonal to the workspace grid.", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 			End If
 
 		End If

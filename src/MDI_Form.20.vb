@@ -313,7 +313,7 @@ Partial Friend Class MDI_Form
         ' this application get a new tooltip; the rest keep the one they had.
         For i As Integer = 1 To 29
             If IsJctTypeValidForApp(i) Then
-                FORMWorkspace.IMG_Toolbox.Item(i).ToolTipText = LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_TYPE, JunctionTypeText(i))
+                FORMWorkspace.IMG_Toolbox(i).ToolTipText = LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_TYPE, JunctionTypeText(i))
             End If
         Next
         'Other items cannot currently change captions/tooltips e.g. AutoSize, Annotation, after a startup so can just be translated once on startup

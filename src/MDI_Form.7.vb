@@ -528,7 +528,7 @@ Partial Friend Class MDI_Form
         ' Only in EXE_Mode are errors from building the path or launching the file skipped. Demo
         ' builds never open a guide.
         If EXE_Mode Then On Error Resume Next
-        If DemoType <> noDemo Then
+        If DemoType <> demotypeEnum.noDemo Then
             Exit Sub
         End If
 
@@ -577,7 +577,7 @@ Partial Friend Class MDI_Form
 
         If EXE_Mode = True Then On Error Resume Next
 
-        If DemoType <> noDemo Then Exit Sub
+        If DemoType <> demotypeEnum.noDemo Then Exit Sub
 
         Website = "https://www.vendor.example/products/" & ToLowerAFT(AppName) & "/services"
         WebsiteClick = LaunchApp(Website, 1, False, "")

@@ -159,13 +159,13 @@ Partial Friend Class MDI_Form
             .ArrangeForm()
             .HelpID = 52
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                ' Option 0 passes False and option 1 uses the default argument; the loops below
+                ' Option 0 passes False and option 1 passes True; the loops below
                 ' act on whatever the two selected-object lists hold after this call.
                 Select Case .OptChosen
                     Case 0
                         FORMWorkspace.DiagramWS.AFTBoundsCompute(False)
                     Case 1
-                        FORMWorkspace.DiagramWS.AFTBoundsCompute()
+                        FORMWorkspace.DiagramWS.AFTBoundsCompute(True)
                 End Select
                 For Each JctView As AFTView_Junction In FORMWorkspace.DiagramWS.AFTListJunctionsSelected
                     ' Setting the default-location flag before UpdateJctLabel makes the update

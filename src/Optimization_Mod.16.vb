@@ -336,7 +336,7 @@ Partial Module Optimization_Mod
 							With JctObj(j).JGenComp
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
-										DesignVariableValue(NumDesignVariables) = .KValue(GlobalDeclarations.diaChangeEnum.diaSolver)
+										DesignVariableValue(NumDesignVariables) = .LossValue(GlobalDeclarations.diaChangeEnum.diaSolver)
 										If DesignVariableLowerBound(NumDesignVariables) < 0 Then DesignVariableLowerBound(NumDesignVariables) = 0
 									Case 1
 										DesignVariableValue(NumDesignVariables) = JctObj(j).CdASolver(False)
@@ -350,7 +350,7 @@ Partial Module Optimization_Mod
 							With JctObj(j).JHeatExch
 								Select Case GSCManager.VariableObj(i).ParameterType
 									Case 0
-										DesignVariableValue(NumDesignVariables) = .KValue(GlobalDeclarations.diaChangeEnum.diaSolver)
+										DesignVariableValue(NumDesignVariables) = .LossValue(GlobalDeclarations.diaChangeEnum.diaSolver)
 										If DesignVariableLowerBound(NumDesignVariables) < 0 Then DesignVariableLowerBound(NumDesignVariables) = 0
 									Case 1
 										DesignVariableValue(NumDesignVariables) = .HeatRateSolver
@@ -461,14 +461,14 @@ Partial Module Optimization_Mod
 										If DesignVariableLowerBound(NumDesignVariables) < 0 Then DesignVariableLowerBound(NumDesignVariables) = 0
 									Case 4
 										Select Case .ControlType
-											Case GlobalDeclarations.PumpControlTypeEnum.pumpControlFCV
+											Case PumpCtrlTypeEnum.PumpCtrlTypeVolFlow
 												DesignVariableValue(NumDesignVariables) = .CompressorControlFlowVol
-											Case GlobalDeclarations.PumpControlTypeEnum.pumpControlPCV
+											Case PumpCtrlTypeEnum.PumpCtrlTypePressureDischarge
 												DesignVariableValue(NumDesignVariables) = .ControlValueSolver
-											Case GlobalDeclarations.PumpControlTypeEnum.pumpControlPCVU1
-											Case GlobalDeclarations.PumpControlTypeEnum.PumpControlSuctionPCV
+											Case PumpCtrlTypeEnum.PumpCtrlTypeHeadDischarge
+											Case PumpCtrlTypeEnum.PumpCtrlTypePressureSuction
 												DesignVariableValue(NumDesignVariables) = .ControlValueSolver
-											Case GlobalDeclarations.PumpControlTypeEnum.PumpControlsuctionPCVU1
+											Case PumpCtrlTypeEnum.PumpCtrlTypeHeadSuction
 											Case GlobalDeclarations.PumpControlTypeEnum.PumpControlSpeed
 												DesignVariableValue(NumDesignVariables) = .ControlValueSolver
 										End Select

@@ -421,7 +421,7 @@ Partial Module Optimization_Mod
                 Case 4
                     If Not (GetGradient) Then
                         If UseOldVRDMethods Then
-                            ALLDOTC(IGOTO, OptimizationData.Method, IPRINT, NumDesignVariables, NumConstraints, DesignVariableValue(1), DesignVariableLowerBound(1), DesignVariableUpperBound(1), objective, OptimizationData.MinMax, ConstraintValue(1), RPRM(1), IPRM(1), WK(1), NRWK, IWK(1), NRIWK, DISCRT(1), IDISCR(1))
+                            ALLDOTC(IGOTO, OptimizationData.Method, IPRINT, NumDesignVariables, NumConstraints, DesignVariableValue(1), DesignVariableLowerBound(1), DesignVariableUpperBound(1), objective, OptimizationData.MinMaxFlag, ConstraintValue(1), RPRM(1), IPRM(1), WK(1), NRWK, IWK(1), NRIWK, DISCRT(1), IDISCR(1))
 
                         Else
                             ' The newer routines take 0-based arrays. Copy each array in before
@@ -435,7 +435,7 @@ Partial Module Optimization_Mod
                             ShiftArrayBase(DISCRT, DISCRT_Base0, True, 0)
                             ShiftArrayBase(IDISCR, IDISCR_Base0, True, 0)
 
-                            ALLDOT(IGOTO, OptimizationData.Method, IPRINT, NumDesignVariables, NumConstraints, DesignVariableValue_Base0(0), DesignVariableLowerBound_Base0(0), DesignVariableUpperBound_Base0(0), objective, OptimizationData.MinMax, ConstraintValue_Base0(0), RPRM(1), IPRM(1), WK_Base0(0), NRWK, IWK_Base0(0), NRIWK, DISCRT_Base0(0), IDISCR_Base0(0))
+                            ALLDOT(IGOTO, OptimizationData.Method, IPRINT, NumDesignVariables, NumConstraints, DesignVariableValue_Base0(0), DesignVariableLowerBound_Base0(0), DesignVariableUpperBound_Base0(0), objective, OptimizationData.MinMaxFlag, ConstraintValue_Base0(0), RPRM(1), IPRM(1), WK_Base0(0), NRWK, IWK_Base0(0), NRIWK, DISCRT_Base0(0), IDISCR_Base0(0))
 
                             ShiftArrayBase(DesignVariableValue, DesignVariableValue_Base0, False, NumDesignVariables)
                             ShiftArrayBase(DesignVariableLowerBound, DesignVariableLowerBound_Base0, False, NumDesignVariables)

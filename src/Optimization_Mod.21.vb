@@ -274,9 +274,9 @@ Partial Module Optimization_Mod
             With UniquePipeSet
                 For k = 1 To .NumUniquePipes
                     'look at all regions with the same MSTString
-                    If .item(k).MSTString = MSTString Then
-                        For i = 1 To .item(k).NumPipes
-                            If .item(k).PipeNumber(i) = PipeObj(PipeIndex).Number Then
+                    If .UniquePipe(k).MSTString = MSTString Then
+                        For i = 1 To .UniquePipe(k).NumPipes
+                            If .UniquePipe(k).PipeNumber(i) = PipeObj(PipeIndex).Number Then
                                 'pipe belongs to this unique pipe already
                                 UPipeIndex1 = k
                                 UPipeIndex2 = 0 'not used
@@ -296,8 +296,8 @@ Partial Module Optimization_Mod
             ' This is the last resort: search every region regardless of MSTString.
             With UniquePipeSet
                 For k = 1 To .NumUniquePipes
-                    For i = 1 To .item(k).NumPipes
-                        If .item(k).PipeNumber(i) = PipeObj(PipeIndex).Number Then
+                    For i = 1 To .UniquePipe(k).NumPipes
+                        If .UniquePipe(k).PipeNumber(i) = PipeObj(PipeIndex).Number Then
                             'pipe belongs to this unique pipe already
                             UPipeIndex1 = k
                             UPipeIndex2 = 0 'not used

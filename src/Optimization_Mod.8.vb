@@ -1410,7 +1410,7 @@ Partial Module Optimization_Mod
             ' group with junction cost assignments, and none if no group has any.
             NewGroup = True 'this will allow a blank row before the first group name gets displayed
             For i = 1 To WkspGroups.NumGroups
-                With WkspGroups.Item(i)
+                With WkspGroups.Group(i)
                     If .NumCostTypeJctIndex > 0 Then
                         If NewGroup Then
                             FORMOutput.LST_GeneralOutput.Items.Add("")

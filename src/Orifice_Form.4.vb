@@ -92,7 +92,7 @@ Partial Friend Class Orifice_Form
         ' routine.
         LoadFlag = True
         Dim C As CustomJct
-        C = CustomJctObj.Item(CustomIndex)
+        C = CustomJctObj(CustomIndex)
         'load from custom
         Dim QData As String
         Dim QArray As Integer
@@ -101,26 +101,26 @@ Partial Friend Class Orifice_Form
         C.SetUpCustomData(QArray, "")
 
         'set the junction data
-        FormJctObj.SetInternalToCustomJct(CustomJctObj.Item(CustomIndex))
+        FormJctObj.SetInternalToCustomJct(CustomJctObj(CustomIndex))
 
         'set the remaining data
-        FormJctObj.CustomName = CustomJctObj.Item(CustomIndex).CustomName
+        FormJctObj.CustomName = CustomJctObj(CustomIndex).CustomName
 
         'Set the custom data to the exisitng change object
         TransferOptimizationData()
 
         'get performance data
-        If CustomJctObj.Item(CustomIndex).IsThereRawData(1) Then
+        If CustomJctObj(CustomIndex).IsThereRawData(1) Then
             TempRawDataObj = Nothing
             TempRawDataObj = New RawDataSet
             FormJctObj.RawDataFileName = "None"
-            QData = CustomJctObj.Item(CustomIndex).Item(1).BuildDataSetData(True)
+            QData = CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
             TempRawDataObj.ParseDataSetData(QData, 1, True)
             TempRawDataObj.RefKey = "None"
         End If
 
         ' unload the current rate case obj
-        CustomJctObj.Item(CustomIndex).UnloadCustomData()
+        CustomJctObj(CustomIndex).UnloadCustomData()
 
         'Load the form with the current change data
         Call Load_OrificeData()
@@ -158,15 +158,15 @@ Partial Friend Class Orifice_Form
         If CurrentJctIndex > 0 Then
             ' Slot 0 of the global junction list is used as scratch space for the cost dialog. It
             ' is only rebuilt from the form object when CurrentJctIndex > 0.
-            GlobalDeclarations.JctObj.Item(0) = Nothing
-            GlobalDeclarations.JctObj.Item(0) = New JunctionCommon
+            GlobalDeclarations.JctObj(0) = Nothing
+            GlobalDeclarations.JctObj(0) = New JunctionCommon
 
             'setup the junction type for the comp
-            GlobalDeclarations.JctObj.Item(0).InitializeJctType(FormJctObj.JctType)
+            GlobalDeclarations.JctObj(0).InitializeJctType(FormJctObj.JctType)
 
             ' The same copy flag is used here and when copying back, so the round trip moves the
             ' same set of data.
-            GlobalDeclarations.JctObj.Item(0).CopyMeFrom(FormJctObj, 9)
+            GlobalDeclarations.JctObj(0).CopyMeFrom(FormJctObj, 9)
 
         End If
 
@@ -180,7 +180,7 @@ Partial Friend Class Orifice_Form
 
         If RetValue = System.Windows.Forms.DialogResult.OK Then
             'need to copy costinfo from jctobj to nodeobj
-            FormJctObj.CopyMeFrom(GlobalDeclarations.JctObj.Item(0), 9)
+            FormJctObj.CopyMeFrom(GlobalDeclarations.JctObj(0), 9)
             ' Cost info is copied back and the list refreshed only on OK. Cancel leaves the form
             ' object untouched.
             Junction_Mod.FillJctCostInfo(LST_CostsInfo, FormJctObj)

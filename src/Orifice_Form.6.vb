@@ -536,7 +536,7 @@ Partial Friend Class Orifice_Form
             ' before any edits.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For iCounter = 1 To .NumDesignAlerts
-                SaveDAIDs(iCounter) = .DesignAlertID(iCounter)
+                SaveDAIDs(iCounter) = .DesignAlertSetID(iCounter)
             Next iCounter
 
             ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -544,7 +544,7 @@ Partial Friend Class Orifice_Form
             For iCounter = 1 To .NumDesignAlerts
                 ' Only entries of version 2 or later are checked in the list.
                 If .DesignAlertVersion(iCounter) >= 2 Then
-                    ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(iCounter))
+                    ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(iCounter))
                     If ListIndex >= 0 Then
                         LST_DesignAlerts.SetItemChecked(ListIndex, True)
                     End If

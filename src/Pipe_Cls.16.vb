@@ -433,7 +433,7 @@ Partial Friend Class Pipe_Cls
             ReDim mvarMDParameters(mvarNumMDParameters)
 
             For I = 1 To mvarNumMDParameters
-                mvarMDParameters(I) = .get_MDParam(I)
+                mvarMDParameters(I) = .MDParam(I)
             Next I
 
         End With
@@ -565,8 +565,8 @@ Partial Friend Class Pipe_Cls
             ' and 10 ft over 100 ft give 0.1. The result is clamped to [-1, 1] because stored
             ' elevations can differ by more than the stored length. Equal elevations or a zero
             ' length give 0 rather than dividing by zero.
-            If get_PipeElevationFeet(1) <> get_PipeElevationFeet(2) And mvarLengthTotalFeet > 0 Then
-                SinePipe = (get_PipeElevationFeet(2) - get_PipeElevationFeet(1)) / mvarLengthTotalFeet
+            If PipeElevationFeet(1) <> PipeElevationFeet(2) And mvarLengthTotalFeet > 0 Then
+                SinePipe = (PipeElevationFeet(2) - PipeElevationFeet(1)) / mvarLengthTotalFeet
                 If SinePipe < -1 Then SinePipe = -1
                 If SinePipe > 1 Then SinePipe = 1
             Else

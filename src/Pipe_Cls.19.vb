@@ -272,7 +272,7 @@ Partial Friend Class Pipe_Cls
         GetIntegerData(DataString, Pos, ItemTypeSep, FluidType, LenData)
 
         GetStringData(DataString, Pos, ItemTypeSep, FluidName, LenData)
-        FluidName = FluidName.AddFluidComma
+        FluidName = AddFluidComma(FluidName)
         If FluidName = "None" Then FluidName = ""
 
         ' Fluid pressure and its units are present only for fluid types 2 to 4, 6 and 7. Other
@@ -492,13 +492,13 @@ Partial Friend Class Pipe_Cls
         End If
 
         GetStringData(DataString, Pos, ItemTypeSep, sData, LenData)
-        PipeSizeRangeName = sData.AddFluidComma
+        PipeSizeRangeName = AddFluidComma(sData)
         GetIntegerData(DataString, Pos, ItemTypeSep, mvarLinkData, LenData)
 
         GetIntegerData(DataString, Pos, ItemTypeSep, NumConstraints, LenData)
         For i = 1 To NumConstraints
             GetStringData(DataString, Pos, ItemTypeSep, sData, LenData)
-            AddConstraint(sData.AddFluidComma)
+            AddConstraint(AddFluidComma(sData))
         Next i
 
         GetSingleData(DataString, Pos, ItemTypeSep, StaticBoundaryAngle, LenData)
@@ -593,14 +593,14 @@ Partial Friend Class Pipe_Cls
                 GetStringData(DataString, Pos, ItemTypeSep, sData, LenData)
                 GetIntegerData(DataString, Pos, ItemTypeSep, OldInteger, LenData)
 
-                sData = sData.AddFluidComma
+                sData = AddFluidComma(sData)
             Next i
 
             GetStringData(DataString, Pos, ItemTypeSep, sData, LenData)
-            PipeCostDBDesc = sData.AddFluidComma
+            PipeCostDBDesc = AddFluidComma(sData)
 
             GetStringData(DataString, Pos, ItemTypeSep, sData, LenData)
-            AddLossCostDBDesc = sData.AddFluidComma
+            AddLossCostDBDesc = AddFluidComma(sData)
 
             GetStringData(DataString, Pos, ItemTypeSep, sData, LenData)
 
@@ -639,7 +639,7 @@ Partial Friend Class Pipe_Cls
                 sData = ""
                 GetStringData(DataString, Pos, ItemTypeSep, sData, LenData)
                 If String.IsNullOrEmpty(sData) = False Then
-                    sData = sData.AddFluidComma
+                    sData = AddFluidComma(sData)
                     AddCostDB(sData)
                 End If
             Next i

@@ -711,7 +711,7 @@ ErrorHandler:
                 AddLossIndex = ComponentData.AddLossMgr.GetAddLossIndex(OtherPipeAddLossObj.LossID(AddLossCount))
 
                 With mvarAddLossObj
-                    ALCat = OtherPipeAddLossObj.Cat(AddLossCount)
+                    ALCat = OtherPipeAddLossObj.LossCategory(AddLossCount)
                     ALRef = OtherPipeAddLossObj.LossID(AddLossCount)
                     ALQty = OtherPipeAddLossObj.Quantity(AddLossCount)
                     ALAngle = OtherPipeAddLossObj.Angle(AddLossCount)

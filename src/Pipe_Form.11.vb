@@ -334,7 +334,7 @@ Partial Friend Class Pipe_Form
 
         StartCount = 1
         TotalLossCoeff = 0.0#
-        LastCategory = addlossCatEnum.addlossUnknown
+        LastCategory = FittingLossItem.addlossCatEnum.addlossUnknown
         'Load the contents of the list box. Each category gets a label row,
         'followed by one data row per loss.
         With LST_Summary
@@ -357,7 +357,7 @@ Partial Friend Class Pipe_Form
                             LastCategory = LossCat
                         End If
 
-                        If LossCat >= addlossCatEnum.addlossCatInElement1 And ItemCount > 0 Then
+                        If LossCat >= FittingLossItem.addlossCatEnum.addlossCatInElement1 And ItemCount > 0 Then
 
                             TempStr = ComponentData.AddLossMgr.AddLossItem(ItemCount).GetDisplayName(2, True)
 
@@ -372,7 +372,7 @@ Partial Friend Class Pipe_Form
 
                                 TempStr = TempStr & vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
 
-                            ElseIf ComponentData.AddLossMgr.AddLossItem(ItemCount).Category = addlossCatEnum.addlossCatFlange Then    'Flange special output fields
+                            ElseIf ComponentData.AddLossMgr.AddLossItem(ItemCount).Category = FittingLossItem.addlossCatEnum.addlossCatFlange Then    'Flange special output fields
                                 TempStr = TempStr & vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                 TempStr = TempStr & vbTab & CStr(ElementFactor)
 
@@ -403,7 +403,7 @@ Partial Friend Class Pipe_Form
                         Else
                             'Load losses for individual elements: abrupt, reducing
                             Select Case addLossNum
-                                Case addlossCatEnum.Abrupt_90_Reducing, addlossCatEnum.Abrupt_Expansion, addlossCatEnum.Abrupt_Reducing, addlossCatEnum.Abrupt_Square
+                                Case FittingLossItem.addlossCatEnum.Abrupt_90_Reducing, FittingLossItem.addlossCatEnum.Abrupt_Expansion, FittingLossItem.addlossCatEnum.Abrupt_Reducing, FittingLossItem.addlossCatEnum.Abrupt_Square
                                     ' Angles outside 1 to 179 degrees are labeled as abrupt.
                                     ' The angle is rounded by CInt before the K lookup.
                                     If BendAngle > 179 Or BendAngle < 1 Then
@@ -413,21 +413,21 @@ Partial Friend Class Pipe_Form
                                     End If
 
                                     Select Case addLossNum
-                                        Case addlossCatEnum.Abrupt_Reducing 'abrupt reducing.
+                                        Case FittingLossItem.addlossCatEnum.Abrupt_Reducing 'abrupt reducing.
                                             TempStr = "Contraction to Smaller Area, " & AngleText & ", AR=" & ToSTR(ABKF)
                                             LoopLoss = Calc_PipeAreaChange_K(addLossNum, CInt(BendAngle), ABKF)
                                             OneLoss = LoopLoss * ElementFactor
                                             TempStr = TempStr & vbTab & Format(LoopLoss, "###0.00")
                                             TempStr = TempStr & vbTab & ToSTR(ElementFactor)
                                             TempStr = TempStr & vbTab & Format(OneLoss, "###0.00")
-                                        Case addlossCatEnum.Abrupt_Expansion 'abrupt expand
+                                        Case FittingLossItem.addlossCatEnum.Abrupt_Expansion 'abrupt expand
                                             TempStr = "Expansion to Pipe Area, " & AngleText & ", AR=" & ToSTR(ABKF)
                                             LoopLoss = Calc_PipeAreaChange_K(addLossNum, CInt(BendAngle), ABKF)
                                             OneLoss = LoopLoss * ElementFactor
                                             TempStr = TempStr & vbTab & Format(LoopLoss, "###0.00")
                                             TempStr = TempStr & vbTab & ToSTR(ElementFactor)
                                             TempStr = TempStr & vbTab & Format(OneLoss, "###0.00")
-                                        Case addlossCatEnum.Abrupt_90_Reducing
+                                        Case FittingLossItem.addlossCatEnum.Abrupt_90_Reducing
                                             TempStr = "Contraction to Pipe Area, " & AngleText & ", AR=" & ToSTR(ABKF)
                                             ' Dividing by the area ratio squared re-expresses
                                             ' the K on the other area; for example K 0.50 with
@@ -439,7 +439,7 @@ Partial Friend Class Pipe_Form
                                             TempStr = TempStr & vbTab & Format(LoopLoss, "###0.00")
                                             TempStr = TempStr & vbTab & ToSTR(ElementFactor)
                                             TempStr = TempStr & vbTab & Format(OneLoss, "###0.00")
-                                        Case addlossCatEnum.Abrupt_Square
+                                        Case FittingLossItem.addlossCatEnum.Abrupt_Square
                                             TempStr = "Expansion to Larger Area, " & AngleText & ", AR=" & ToSTR(ABKF)
                                             LoopLoss = CSng(Calc_PipeAreaChange_K(addLossNum, CInt(BendAngle), ABKF) / Math.Pow(CDbl(ABKF), 2))
                                             OneLoss = LoopLoss * ElementFactor
@@ -456,12 +456,12 @@ Partial Friend Class Pipe_Form
 
                                 ' A gasket always starts with its own blank separator and
                                 ' header, whatever LastCategory holds.
-                                Case addlossCatEnum.addlossFlangeGasket
+                                Case FittingLossItem.addlossCatEnum.addlossFlangeGasket
                                     If .RENVEVIAList.Count > 0 Then
                                         .RENVEVIAListAdd("", -1)
                                     End If
 
-                                    .RENVEVIAListAdd(ToUpperAFT(ComponentData.AddLossMgr.GetAddLossCatText(LossCat, addlossCatEnum.addlossFlangeGasket)))
+                                    .RENVEVIAListAdd(ToUpperAFT(ComponentData.AddLossMgr.GetAddLossCatText(LossCat, FittingLossItem.addlossCatEnum.addlossFlangeGasket)))
                                     TempStr = "Added K value" & vbTab & vbTab & vbTab & Format(BendAngle, "###0.00") 'bend angle variable holds K value
                                     ' The gasket K is added to the total once and is not
                                     ' multiplied by ElementFactor.

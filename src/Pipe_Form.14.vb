@@ -352,7 +352,7 @@ Partial Friend Class Pipe_Form
 							' Scale test lines are added only when the fluid uses scale data and
 							' has a scale material set. A "(User Specified)" material shows the
 							' diameter line only.
-							If ComponentData.SystemData.ProjectFluid.Item(.FluidIndex).NSLScaleDataUsed And ComponentData.SystemData.ProjectFluid(FormPipeObj.FluidIndex).NSLScaleMaterial IsNot Nothing Then
+							If ComponentData.SystemData.ProjectFluid(.FluidIndex).NSLScaleDataUsed And ComponentData.SystemData.ProjectFluid(FormPipeObj.FluidIndex).NSLScaleMaterial IsNot Nothing Then
 								MCUFluid = ComponentData.SystemData.ProjectFluid(FormPipeObj.FluidIndex)
 								If MCUFluid.NSLScaleMaterial.Length > 0 Then
 									If MCUFluid.NSLScaleMaterial <> "(User Specified)" Then ViscTxt = ViscTxt & vbCrLf & "Scale Test Pipe = " & MCUFluid.NSLScaleMaterial & ", " & MCUFluid.NSLScaleSize & ", " & MCUFluid.NSLScaleMaterialType
@@ -510,8 +510,8 @@ Partial Friend Class Pipe_Form
                     LBL_InsulationDataName.Enabled() = True
 
                 Case InsulationDataSource.Custom
-                    descs = New String(ComponentData.NumCustomInsulations()) {}
-                    Dim i2 As Integer = ComponentData.NumCustomInsulations()
+                    descs = New String(ComponentData.NumCustomInsulations) {}
+                    Dim i2 As Integer = ComponentData.NumCustomInsulations
 
                     For i As Integer = 1 To i2
 

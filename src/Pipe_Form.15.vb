@@ -51,9 +51,9 @@ Partial Friend Class Pipe_Form
             ' library is preferred over the custom library, and User Entered is picked only when
             ' neither has data.
             If (InsulationsDefined = True And InsulationsCustom = True) Then
-                .RENVEVIAListAdd(LT9998(1), eInsulationDataSource.From_Library)
-                .RENVEVIAListAdd(LT9998(2), eInsulationDataSource.From_Custom_Library)
-                .RENVEVIAListAdd(LT9998(0), eInsulationDataSource.User_Entered)
+                .RENVEVIAListAdd(KSourceText(1), eInsulationDataSource.From_Library)
+                .RENVEVIAListAdd(KSourceText(2), eInsulationDataSource.From_Custom_Library)
+                .RENVEVIAListAdd(KSourceText(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
                 If selectindex <> -1 Then
@@ -62,8 +62,8 @@ Partial Friend Class Pipe_Form
                     .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Library, True)
                 End If
             ElseIf (InsulationsDefined = True) Then
-                .RENVEVIAListAdd(LT9998(1), eInsulationDataSource.From_Library)
-                .RENVEVIAListAdd(LT9998(0), eInsulationDataSource.User_Entered)
+                .RENVEVIAListAdd(KSourceText(1), eInsulationDataSource.From_Library)
+                .RENVEVIAListAdd(KSourceText(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
                 If selectindex <> -1 Then
@@ -72,8 +72,8 @@ Partial Friend Class Pipe_Form
                     .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Library, True)
                 End If
             ElseIf (InsulationsCustom = True) Then
-                .RENVEVIAListAdd(LT9998(2), eInsulationDataSource.From_Custom_Library)
-                .RENVEVIAListAdd(LT9998(0), eInsulationDataSource.User_Entered)
+                .RENVEVIAListAdd(KSourceText(2), eInsulationDataSource.From_Custom_Library)
+                .RENVEVIAListAdd(KSourceText(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
 
                 If selectindex <> -1 Then
@@ -82,7 +82,7 @@ Partial Friend Class Pipe_Form
                     .RENVEVIAListSetSelectedItem(eInsulationDataSource.From_Custom_Library, True)
                 End If
             Else
-                .RENVEVIAListAdd(LT9998(0), eInsulationDataSource.User_Entered)
+                .RENVEVIAListAdd(KSourceText(0), eInsulationDataSource.User_Entered)
                 .BindEnd()
                 If selectindex <> -1 Then
                     .SelectedItem = .RENVEVIAList(selectindex)
@@ -195,16 +195,16 @@ Partial Friend Class Pipe_Form
             'Wall Heat Conduction, either from a library, or from the user
             If MaterialIndex > 0 Then
                 If ComponentData.PipeMaterialList(MaterialIndex).DataExists(eConductivityOrFouling.Conductivity) Then
-                    .TextMatrix(3, 2) = LT9998(1)
+                    .TextMatrix(3, 2) = KSourceText(1)
                     .TextMatrix(3, 3) = "From Library"
                 Else
-                    .TextMatrix(3, 2) = LT9998(0)
+                    .TextMatrix(3, 2) = KSourceText(0)
                 End If
                 ' Runs whenever a material is chosen, whether or not conductivity data exists for
                 ' it.
                 SetThicknessInGrid(3)
             Else
-                .TextMatrix(3, 2) = LT9998(0)
+                .TextMatrix(3, 2) = KSourceText(0)
             End If
 
             ' For pipes the wall thickness and conductivity applies to the fluid side as well
@@ -215,23 +215,23 @@ Partial Friend Class Pipe_Form
             If TypeIndex > 0 Then
                 With ComponentData.PipeMaterialList(MaterialIndex).PipeSize(sizeIndex).PipeType(TypeIndex)
                     If .NumInsulationDataSets(-1, -1) > 0 Then
-                        GRD_HeatTransfer.TextMatrix(4, 2) = LT9998(1)
+                        GRD_HeatTransfer.TextMatrix(4, 2) = KSourceText(1)
                         GRD_HeatTransfer.TextMatrix(4, 3) = .InsulationDataSetAndDatabaseDefault
                         GRD_HeatTransfer.Cell(CellPropertySettings.flexcpChecked, 4, 1) = CellCheckedSettings.flexChecked
                         SetThicknessInGrid(4)
                     Else
-                        GRD_HeatTransfer.TextMatrix(4, 2) = LT9998(0)
+                        GRD_HeatTransfer.TextMatrix(4, 2) = KSourceText(0)
                     End If
                 End With
             Else
-                .TextMatrix(4, 2) = LT9998(0)
+                .TextMatrix(4, 2) = KSourceText(0)
             End If
             ' For Pipes, insulation applies to the inside also
             GRD_HeatTransfer_AfterEdit(GRD_HeatTransfer, New C1.Win.C1FlexGrid.RowColEventArgs(4, 2))
 
             'Set Default Convection Data
-            .TextMatrix(5, 2) = LT9998(0)
-            .TextMatrix(6, 2) = LT9998(0)
+            .TextMatrix(5, 2) = KSourceText(0)
+            .TextMatrix(6, 2) = KSourceText(0)
 
             For LineSize = 0 To 6
                 .FixedAlignment(LineSize) = AlignmentSettings.flexAlignCenterBottom

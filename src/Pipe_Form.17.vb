@@ -134,7 +134,7 @@ Partial Friend Class Pipe_Form
 					j = 2 'Conductivities column
 					For i = 2 To 5
 						'set source:
-						GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(.HTResistance(i).ConductivitySourceType))
+						GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSourceText(.HTResistance(i).ConductivitySourceType))
 						'set value:
 						Select Case KSourceIndex(GRD_HeatTransfer.get_TextMatrix(i + 1, j))
 							Case KSourceEnum.kSourceUserSpecified
@@ -161,14 +161,14 @@ Partial Friend Class Pipe_Form
 											If ComponentData.PipeMaterialList(PipeMaterialIndex).PipeSize(PipeSizeIndex).PipeType(PipeTypeIndex).NumInsulationDataSets(-1, -1) > 0 Then
 												GRD_HeatTransfer.set_TextMatrix(i + 1, 3, ComponentData.PipeMaterialList(PipeMaterialIndex).PipeSize(PipeSizeIndex).PipeType(PipeTypeIndex).InsulationDataSetDefault) 'K source
 											Else
-												GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
+												GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSourceText(KSourceEnum.kSourceUserSpecified))
 												GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 											End If
 										End If
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									Else
 										'no selection yet
-										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
+										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSourceText(KSourceEnum.kSourceUserSpecified))
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									End If
@@ -185,7 +185,7 @@ Partial Friend Class Pipe_Form
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, .HTResistance(i).ConductivitySourceName) 'K source
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									Else
-										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
+										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSourceText(KSourceEnum.kSourceUserSpecified))
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									End If
@@ -296,7 +296,7 @@ Partial Friend Class Pipe_Form
 					j = 2 'Conductivities column
 					For i = 2 To 5
 						'set source:
-						GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(.HTResistance(i).ConductivitySourceType))
+						GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSourceText(.HTResistance(i).ConductivitySourceType))
 						'set value:
 						Select Case KSourceIndex(GRD_HeatTransfer.get_TextMatrix(i + 1, j))
 							Case KSourceEnum.kSourceUserSpecified
@@ -319,14 +319,14 @@ Partial Friend Class Pipe_Form
 											If ComponentData.PipeMaterialList(PipeMaterialIndex).PipeSize(PipeSizeIndex).PipeType(PipeTypeIndex).NumInsulationDataSets(-1, -1) > 0 Then
 												GRD_HeatTransfer.set_TextMatrix(i + 1, 3, ComponentData.PipeMaterialList(PipeMaterialIndex).PipeSize(PipeSizeIndex).PipeType(PipeTypeIndex).InsulationDataSetDefault) 'K source
 											Else
-												GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
+												GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSourceText(KSourceEnum.kSourceUserSpecified))
 												GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 											End If
 										End If
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									Else
 										'no selection yet
-										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
+										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSourceText(KSourceEnum.kSourceUserSpecified))
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									End If
@@ -340,7 +340,7 @@ Partial Friend Class Pipe_Form
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, .HTResistance(i).ConductivitySourceName) 'K source
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									Else
-										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSOURCES(KSourceEnum.kSourceUserSpecified))
+										GRD_HeatTransfer.set_TextMatrix(i + 1, j, KSourceText(KSourceEnum.kSourceUserSpecified))
 										GRD_HeatTransfer.set_TextMatrix(i + 1, 3, cEmptyString)
 										CommonControls.SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, i + 1, 3)
 									End If

@@ -166,7 +166,7 @@ Partial Friend Class Pipe_Form
 
 
         SetListTabs()
-        i = SetTabStopsInRENVEVIAListBox(Me.LST_CostsInfo, 55)
+        i = SetTabStopsInRENVEVIAListBox(Me.LST_CostsInfo, {55})
 
         Me.TAB_FluidProperties.TabVisible = False
 

@@ -79,7 +79,7 @@ Partial Friend Class Pipe_Form
 										' can be shown as a number. With more constants no single
 										' value fits the cell, so a label is shown instead.
 										If PipeMaterialList(c).NumCurveFitConsts(CondApproxIndex.pipeConduct) = 1 Then
-											.TextMatrix(eventArgs.Row, 3) = ToSTR(PipeMaterialList(c).Conductivity(1, 0))
+											.TextMatrix(eventArgs.Row, 3) = ToSTR(PipeMaterialList(c).CurveFitConstant(1, 0))
                                             SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, 3, 3)
 										Else
 											.TextMatrix(eventArgs.Row, 3) = "From Library"
@@ -408,7 +408,7 @@ Partial Friend Class Pipe_Form
         PipeObj(0).CopyMeFrom(FormPipeObj, CopyType.CopyEverythingNoSizes)
 
         Dim PipeDataForm As CopyDataFromPipeJct_Form = New CopyDataFromPipeJct_Form With {
-            .OtherObjTag = ObjectType.ObjectTypePipe,
+            .OtherObjTag = ObjectType.Pipe,
             .OtherObjIndex = ParentIndex
         }
 
@@ -495,8 +495,8 @@ Partial Friend Class Pipe_Form
 			' skip the first one (the pipe layer) when calculating the total OD of the pipe and insulation
             For objIndex = 2 To 5
                 If .HTResistance(.HTResistanceOrder(objIndex)).Applied Then
-                    '=Sum from 2 to 5 of all insulation layer of (Layer(i).HTResistance.Diameter(1)*2)
-                    v = v + (.HTResistance(.HTResistanceOrder(objIndex))(diaChangeEnum.diaSolver) * 2)
+                    '=Sum from 2 to 5 of all insulation layer of (Layer(i).HTResistance.ThicknessFeet*2)
+                    v = v + (.HTResistance(.HTResistanceOrder(objIndex)).ThicknessFeet(diaChangeEnum.diaSolver) * 2)
                 End If
             Next
         End With
@@ -589,6 +589,17 @@ Partial Friend Class Pipe_Form
             End Select
 		End With
 	End Sub
+    Private Sub CheckDesignAlertsOnTab()
+        With TAB_DesignAlerts
+            .Text = TAB_DesignAlerts.Text.Trim
+            ' Image 3 marks the tab while any alert is checked, and -1 removes the image.
+            If LST_DesignAlerts.CheckedItems.Count > 0 Then
+                .ImageIndex = 3
+            Else
+                .ImageIndex = -1
+            End If
+        End With
+    End Sub
 
     Private Sub UpdateHTGridThickness()
         'To enter the thickness for each row

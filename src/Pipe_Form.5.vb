@@ -71,7 +71,7 @@ Partial Friend Class Pipe_Form
 				' Soil thickness is converted to feet and must be at least half the Calc_ODAmb
 				' value. For example, 1.5 ft against a Calc_ODAmb of 4 gives 1.5 < 2, so it is
 				' rejected.
-				If .get_HTResistance(HTResistanceNameEnum.buriedPipe_Soil).Thickness * Convert_To_Feet(.PipeSoilDepthUnits) < 0.5 * dOuterRadius Then
+				If .HTResistance(HTResistanceNameEnum.buriedPipe_Soil).Thickness * Convert_To_Feet(.PipeSoilDepthUnits) < 0.5 * dOuterRadius Then
 					sNoEntry = "The buried pipe depth must be greater than the outer radius of the buried pipe and inuslation."
 					ShowMessage(sNoEntry, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 
@@ -296,7 +296,7 @@ Partial Friend Class Pipe_Form
 			With FormPipeObj
 				' The depth check is skipped when the soil depth units are not recognised.
 				If CommonStrings.UnitsExist(.PipeSoilDepthUnits) Then
-					If .get_HTResistance(HTResistanceNameEnum.buriedPipe_Soil).Thickness * Convert_To_Feet(.PipeSoilDepthUnits) < 0.5 * dOuterRadius Then
+					If .HTResistance(HTResistanceNameEnum.buriedPipe_Soil).Thickness * Convert_To_Feet(.PipeSoilDepthUnits) < 0.5 * dOuterRadius Then
 						sNoEntry = "The buried pipe depth must be greater than the outer radius of the buried pipe and inuslation."
 						ShowMessage(sNoEntry, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 
@@ -332,7 +332,7 @@ Partial Friend Class Pipe_Form
 			DesignAlertMgr.ClearObjTagFromAllSets(PipeObj(CurrentPipeIndex).Number)
 			Dim nAlerts As Integer = PipeObj(CurrentPipeIndex).NumDesignAlerts
 			For i As Integer = 1 To nAlerts
-				Dim iInd As Integer = DesignAlertMgr.GetDAIndexFromSetID(PipeObj(CurrentPipeIndex).get_DesignAlertSetID(i))
+				Dim iInd As Integer = DesignAlertMgr.GetDAIndexFromSetID(PipeObj(CurrentPipeIndex).DesignAlertSetID(i))
 				DesignAlertMgr.AddObjectIndexToDASet(CurrentPipeIndex, iInd)
 			Next
 			If GraphicsChange And CurrentPipeIndex > 0 Then
@@ -450,17 +450,17 @@ Partial Friend Class Pipe_Form
 
 			'Set friction model for this database
 			CMB_FrictionType.BindStart()
-			CMB_FrictionType.RENVEVIAListAdd(GetRoughText(.get_FrictionModel(DBIndex)), .get_FrictionModel(DBIndex))
+			CMB_FrictionType.RENVEVIAListAdd(GetRoughText(.FrictionModel(DBIndex)), .FrictionModel(DBIndex))
 			CMB_FrictionType.BindEnd()
 			CMB_FrictionType.SelectedIndex = 0
 			EnableTextBox(TXT_Friction, False, False, False)
 
 			'Set friction value for this database, converting to pref. unit if necessary
-			If .get_FrictionModel(DBIndex) = FrictionMethodEnum.Eqlen Then
+			If .FrictionModel(DBIndex) = FrictionMethodEnum.Eqlen Then
 
 				' Converts from the database units to feet, then to the preferred length unit. For
 				' example, 10 m becomes 10 * 3.28084 * 1 = 32.8 when feet are preferred.
-				fRValue = .get_FrictionValue(DBIndex) * Convert_To_Feet(.get_FrictionValueUnits(DBIndex)) * Convert_From_Feet(ParameterData.PreferredUnits(UnitParameter.ufLength))
+				fRValue = .FrictionValue(DBIndex) * Convert_To_Feet(.FrictionValueUnits(DBIndex)) * Convert_From_Feet(ParameterData.PreferredUnits(UnitParameter.ufLength))
 				frictionUnitID = ParameterData.PreferredUnits(UnitParameter.ufLength)
 				sFrictionUnits = GetCustomDisplayUnit(UnitParameter.ufLength, frictionUnitID)
 				' If the preferred unit is not in the list, add it and select it.
@@ -471,10 +471,10 @@ Partial Friend Class Pipe_Form
 
 				TXT_Friction.Text = ToSTR(fRValue)
 
-			ElseIf .get_FrictionModel(DBIndex) = FrictionMethodEnum.ColebrookWhite Then
+			ElseIf .FrictionModel(DBIndex) = FrictionMethodEnum.ColebrookWhite Then
 				' Same conversion pattern, but it goes through s2/ft5 and uses the equivalent
 				' length factor units.
-				fRValue = .get_FrictionValue(DBIndex) * Convert_To_s2_ft5(.get_FrictionValueUnits(DBIndex)) * Convert_From_s2_ft5(ParameterData.PreferredUnits(UnitParameter.ufEquivalentLengthFctr))
+				fRValue = .FrictionValue(DBIndex) * Convert_To_s2_ft5(.FrictionValueUnits(DBIndex)) * Convert_From_s2_ft5(ParameterData.PreferredUnits(UnitParameter.ufEquivalentLengthFctr))
 				frictionUnitID = ParameterData.PreferredUnits(UnitParameter.ufEquivalentLengthFctr)
 				sFrictionUnits = GetCustomDisplayUnit(UnitParameter.ufEquivalentLengthFctr, frictionUnitID)
 				If Not Change_ComboBox_ListIndex(CMB_FrictionUnits, frictionUnitID, False, False, False) Then
@@ -486,8 +486,8 @@ Partial Friend Class Pipe_Form
 
 			' Other models show the stored value without conversion. Zero or negative values leave
 			' the box blank.
-			ElseIf .get_FrictionValue(DBIndex) > 0.0# Then
-				TXT_Friction.Text = ToSTR(.get_FrictionValue(DBIndex))
+			ElseIf .FrictionValue(DBIndex) > 0.0# Then
+				TXT_Friction.Text = ToSTR(.FrictionValue(DBIndex))
 			Else
 				TXT_Friction.Text = ""
 			End If

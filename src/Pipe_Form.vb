@@ -26,7 +26,7 @@ Partial Friend Class Pipe_Form
     Private TempFluidIndex As Integer = 0
     'Guarantees that changes in control values will be properly saved when form is hidden
     'improvement regrading asking some changes are not saved
-    Dim ModelSavedStateAfterClose As Boolean = ModelSavedFlag
+    Dim ModelSavedStateAfterClose As ModelSaveFlagEnum = ModelSavedFlag
     'Guarantees that initial pipes data will be loaded from proj file when form had not been loaded before
 
     Dim InitialPipesData As New List(Of Pipe_Cls)

@@ -12,7 +12,7 @@ Friend Class PrintInfo
 #End Region
 
 #Region " Methods"
-    Sub New(ByVal bText As String, ByVal bShowBasedOnTab As Boolean, ByVal bShow As Boolean, ByVal bSelected As Boolean, ByVal cTabPage As RENVEVIATabPage)
+    Sub New(ByVal bText As String, ByVal bShowBasedOnTab As Boolean, ByVal bShow As Boolean, ByVal bSelected As Boolean, Optional ByVal cTabPage As RENVEVIATabPage = Nothing)
         Text = bText
         ShowBasedOnTab = bShowBasedOnTab
         Show = bShow

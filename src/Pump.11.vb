@@ -211,7 +211,7 @@ Partial Friend Class Pump
                             ' RawDataFileName. They differ only in the text they return and the
                             ' CurveType they set. When no data set is found, the coefficient text
                             ' is still returned on its own.
-                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(get_PumpConfig(CurrentConfig).RawDataFileName))
+                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(PumpConfig(CurrentConfig).RawDataFileName))
                             If compDataSet Is Nothing Then
                                 Return tempStr
                             Else
@@ -228,7 +228,7 @@ Partial Friend Class Pump
                                 Return New Tuple(Of String, RawDataSet)(tempStr, compDataSet)
                             End If
                         ElseIf .CurveFitType = PumpCurveFitTypeEnum.XYData Then
-                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(get_PumpConfig(CurrentConfig).RawDataFileName))
+                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(PumpConfig(CurrentConfig).RawDataFileName))
                             If compDataSet Is Nothing Then
                                 ' XY data has no text form, so a missing data set shows
                                 ' "Undefined". The coefficient branch can still fall back to its
@@ -267,7 +267,7 @@ Partial Friend Class Pump
                                     tempStr = tempStr & "0"
                                 End If
                             Next
-                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(get_PumpConfig(CurrentConfig).RawDataFileName))
+                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(PumpConfig(CurrentConfig).RawDataFileName))
                             If compDataSet Is Nothing Then
                                 Return tempStr
                             Else
@@ -281,7 +281,7 @@ Partial Friend Class Pump
                                 Return New Tuple(Of String, RawDataSet)(tempStr, compDataSet)
                             End If
                         ElseIf .CurveFitType = PumpCurveFitTypeEnum.XYData Then
-                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(get_PumpConfig(CurrentConfig).RawDataFileName))
+                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(PumpConfig(CurrentConfig).RawDataFileName))
                             If compDataSet Is Nothing Then
                                 Return "Undefined"
                             Else
@@ -314,7 +314,7 @@ Partial Friend Class Pump
                                     tempStr = tempStr & "0"
                                 End If
                             Next
-                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(get_PumpConfig(CurrentConfig).RawDataFileName))
+                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(PumpConfig(CurrentConfig).RawDataFileName))
                             If compDataSet Is Nothing Then
                                 Return tempStr
                             Else
@@ -328,7 +328,7 @@ Partial Friend Class Pump
                                 Return New Tuple(Of String, RawDataSet)(tempStr, compDataSet)
                             End If
                         ElseIf .CurveFitType = PumpCurveFitTypeEnum.XYData Then
-                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(get_PumpConfig(CurrentConfig).RawDataFileName))
+                            Dim compDataSet As RawDataSet = ComponentData.RawDataManager(ComponentData.RawDataManager.GetDataSetIndex(PumpConfig(CurrentConfig).RawDataFileName))
                             If compDataSet Is Nothing Then
                                 Return "Undefined"
                             Else
@@ -426,7 +426,7 @@ Partial Friend Class Pump
                     If ImpellerVariationType <= 1 Then
                         Return ToSTR(ImpellerRatio * 100) & "%"
                     ElseIf CurrentConfig >= 1 Then
-                        Return ToSTR(ImpellerSize) & " " & Units_Mod.GetCustomDisplayUnit(eUnitFamilyID.InnerDiameter, get_PumpConfig(CurrentConfig).ImpellerDiaUnits)
+                        Return ToSTR(ImpellerSize) & " " & Units_Mod.GetCustomDisplayUnit(eUnitFamilyID.InnerDiameter, PumpConfig(CurrentConfig).ImpellerDiaUnits)
                     Else
                         Return "N/A"
                     End If

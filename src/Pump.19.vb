@@ -562,7 +562,7 @@ Partial Friend Class Pump
                     If SlurryDerateMethod = 4 Then
                         mvarNumPropDefs = mvarNumPropDefs + 1
                         mvarPropDefString(mvarNumPropDefs) = "4-Component Model Not Used"
-                        If ComponentData.SystemData.ViscosityData.Model = 9 Then
+                        If ComponentData.SystemData.ViscosityData.chb = 9 Then
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         Else
                             JctPropertiesOK = False

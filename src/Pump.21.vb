@@ -36,14 +36,14 @@ Partial Friend Class Pump
 		End If
 		'Clear condition flags
 		Select Case mvarControlType
-			Case GlobalDeclarations.PumpControlTypeEnum.None
+			Case PumpCtrlTypeEnum.PumpCtrlTypeNone
 				mvarIsControlFlowPump = False
 				mvarIsControlDischargePressurePump = False
 				mvarIsControlSuctionPressurePump = False
 				IsPumpControlling = False
 			' Compressor pressure and pump discharge pressure both set the discharge flag. Exactly
 			' one of the three flags is set for any control type other than None.
-			Case GlobalDeclarations.PumpControlTypeEnum.CompressorPressure, GlobalDeclarations.PumpControlTypeEnum.PumpDischargePressure 'No need to update other flags, since the Case-5 (pressure) disables the other control types.
+			Case PumpCtrlTypeEnum.PumpCtrlTypeHeadDischarge, PumpCtrlTypeEnum.PumpCtrlTypePressureDischarge 'No need to update other flags, since the Case-5 (pressure) disables the other control types.
 				'Set condition, if current conditions do not exceed control pressure.
 				mvarIsControlFlowPump = False
 				mvarIsControlDischargePressurePump = True
@@ -54,13 +54,13 @@ Partial Friend Class Pump
 				Else
 					'Let the follower pump determine if the leader is controlling
 				End If
-			Case GlobalDeclarations.PumpControlTypeEnum.VolumeFlowRate, GlobalDeclarations.PumpControlTypeEnum.MassFlowRate 'No need to update other flags, since the Case-1 (flow) disables the other control types.
+			Case PumpCtrlTypeEnum.PumpCtrlTypeVolFlow, PumpCtrlTypeEnum.PumpCtrlTypeMassFlow 'No need to update other flags, since the Case-1 (flow) disables the other control types.
 				'Set condition, if current condition exceeds current flowrate exceeds control flowrate for flow-based control.
 				mvarIsControlFlowPump = True
 				mvarIsControlDischargePressurePump = False
 				mvarIsControlSuctionPressurePump = False
 				IsPumpControlling = True
-			Case GlobalDeclarations.PumpControlTypeEnum.PumpSuctionPressure, GlobalDeclarations.PumpControlTypeEnum.CompressorSuctionPressure
+			Case PumpCtrlTypeEnum.PumpCtrlTypePressureSuction, PumpCtrlTypeEnum.PumpCtrlTypeHeadSuction
 				'Set condition, if current conditions do not exceed control pressure.
 				mvarIsControlFlowPump = False
 				mvarIsControlDischargePressurePump = False
@@ -392,7 +392,7 @@ Partial Friend Class Pump
 		mvarPumpControlFlow = 0.0#
 		mvarCompressorControlFlowVol = 0.0#
 
-		If mvarControlType = GlobalDeclarations.PumpControlTypeEnum.None Then
+		If mvarControlType = PumpCtrlTypeEnum.PumpCtrlTypeNone Then
 			Exit Sub
 		ElseIf Not (ParentJctIndex > 0) Then
 			Exit Sub
@@ -405,16 +405,16 @@ Partial Friend Class Pump
 
 		'Adjust pressure-based values for elevation changes
 		Select Case mvarControlType
-			Case GlobalDeclarations.PumpControlTypeEnum.PumpSuctionPressure
+			Case PumpCtrlTypeEnum.PumpCtrlTypePressureSuction
 				' Suction control converts with the ambient pressure at the inlet elevation
 				' JctElevation(1), and discharge control uses JctElevation(2). This turns gauge
 				' entries into psia at the correct height.
 				pres0 = SolveMod.GetPAmbientAt(GlobalDeclarations.PressureAmbientLocationEnum.UseElevation, 0, 0, GlobalDeclarations.JctObj(ParentJctIndex).JctElevation(1), 0)
 				mvarPumpControlPressure = Units_Mod.ConvertPressure(ControlValue, ControlUnits, gstrPSI_abs, pres0)
-			Case GlobalDeclarations.PumpControlTypeEnum.PumpDischargePressure
+			Case PumpCtrlTypeEnum.PumpCtrlTypePressureDischarge
 				pres0 = SolveMod.GetPAmbientAt(GlobalDeclarations.PressureAmbientLocationEnum.UseElevation, 0, 0, GlobalDeclarations.JctObj(ParentJctIndex).JctElevation(2), 0)
 				mvarPumpControlPressure = Units_Mod.ConvertPressure(ControlValue, ControlUnits, gstrPSI_abs, pres0)
-			Case GlobalDeclarations.PumpControlTypeEnum.VolumeFlowRate
+			Case PumpCtrlTypeEnum.PumpCtrlTypeVolFlow
 				If Density <= 0.0# Then
 					Exit Sub
 				End If
@@ -422,7 +422,7 @@ Partial Friend Class Pump
 				' give 249.6 for the control flow and 4 for the volume flow.
 				mvarPumpControlFlow = ControlValue * Units_Mod.Convert_To_CFS(ControlUnits) * Density * NumberParallelPumps
 				mvarCompressorControlFlowVol = ControlValue * Units_Mod.Convert_To_CFS(ControlUnits) * NumberParallelPumps
-			Case GlobalDeclarations.PumpControlTypeEnum.MassFlowRate
+			Case PumpCtrlTypeEnum.PumpCtrlTypeMassFlow
 				mvarPumpControlFlow = ControlValue * Units_Mod.Convert_To_lbm_s(ControlUnits, -1, -1) * NumberParallelPumps
 		End Select
 		' UpdateBEP is skipped when density is not positive; the mass flow case reaches this point
@@ -633,9 +633,9 @@ Partial Friend Class Pump
 					' stays at 1.
 					SteadySpeed = 1.0#
 					'Determine the pump speed.
-					If (Speed > 0) And (mvarControlType = GlobalDeclarations.PumpControlTypeEnum.None) Then
+					If (Speed > 0) And (mvarControlType = PumpCtrlTypeEnum.PumpCtrlTypeNone) Then
 						SteadySpeed = Speed
-					ElseIf mvarControlType > GlobalDeclarations.PumpControlTypeEnum.None Then
+					ElseIf mvarControlType > PumpCtrlTypeEnum.PumpCtrlTypeNone Then
 						SteadySpeed = CalcCtrlPumpSpeed(ParentJctIndex, 0)
 					End If
 				End If
@@ -692,19 +692,19 @@ Partial Friend Class Pump
 
 		'Control data
 		Select Case ControlType
-			Case GlobalDeclarations.PumpControlTypeEnum.None
+			Case PumpCtrlTypeEnum.PumpCtrlTypeNone
 				ControlValueSolver = 0
 				PumpIsControllingTransient = False
 
-			Case GlobalDeclarations.PumpControlTypeEnum.CompressorPressure, GlobalDeclarations.PumpControlTypeEnum.PumpDischargePressure
+			Case PumpCtrlTypeEnum.PumpCtrlTypeHeadDischarge, PumpCtrlTypeEnum.PumpCtrlTypePressureDischarge
 				' When GSC variable type 4 is used on the junction, ControlValueSolver is left as
 				' it is, so the GSC value applies.
 				If GlobalDeclarations.JctObj(ParentJctIndex).IsGSCVariableTypeUsed(4) = False Then
-					If ControlType = GlobalDeclarations.PumpControlTypeEnum.CompressorPressure Then 'The "CompressorStation" is legacy for pump stations
+					If ControlType = PumpCtrlTypeEnum.PumpCtrlTypeHeadDischarge Then 'The "CompressorStation" is legacy for pump stations
 						UpstreamPipeIndex = GlobalDeclarations.JctObj(ParentJctIndex).PipeIndex(2)
 						ControlValueSolver = ControlValue * Units_Mod.Convert_To_Feet(ControlUnits)
 						SuctionElevation = SolveMod.GetPAmbientAt(GlobalDeclarations.PressureAmbientLocationEnum.UseElevation, 0, 0, GlobalDeclarations.JctObj(ParentJctIndex).JctElevation(2), 0)
-					ElseIf ControlType = GlobalDeclarations.PumpControlTypeEnum.PumpDischargePressure Then
+					ElseIf ControlType = PumpCtrlTypeEnum.PumpCtrlTypePressureDischarge Then
 						SuctionElevation = SolveMod.GetPAmbientAt(GlobalDeclarations.PressureAmbientLocationEnum.UseElevation, 0, 0, GlobalDeclarations.JctObj(ParentJctIndex).JctElevation(2), 0)
 						ControlValueSolver = Units_Mod.ConvertPressure(ControlValue, ControlUnits, gstrPSI_abs, SuctionElevation)
 
@@ -721,16 +721,16 @@ Partial Friend Class Pump
 						PumpIsControllingTransient = IsPumpControlling
 				End Select
 
-			Case GlobalDeclarations.PumpControlTypeEnum.VolumeFlowRate, GlobalDeclarations.PumpControlTypeEnum.MassFlowRate
+			Case PumpCtrlTypeEnum.PumpCtrlTypeVolFlow, PumpCtrlTypeEnum.PumpCtrlTypeMassFlow
 				If GlobalDeclarations.JctObj(ParentJctIndex).IsGSCVariableTypeUsed(4) = False Then
 
-					If ControlType = GlobalDeclarations.PumpControlTypeEnum.MassFlowRate Then
+					If ControlType = PumpCtrlTypeEnum.PumpCtrlTypeMassFlow Then
 						ControlValueSolver = ControlValue * Units_Mod.Convert_To_lbm_s(ControlUnits, -1, -1) * NumberParallelPumps
 						' For mass flow control the value is scaled by the number of parallel
 						' pumps, and the slurry multiplier is recomputed with the last argument 1,
 						' replacing the value set above.
 						SlurryFlowMultiplier = GetSlurryFlowMultiplier(ParentJctIndex, GlobalDeclarations.JctObj(ParentJctIndex).PipeIndex(1), SlurryFlowType, 1)
-					ElseIf ControlType = GlobalDeclarations.PumpControlTypeEnum.VolumeFlowRate Then
+					ElseIf ControlType = PumpCtrlTypeEnum.PumpCtrlTypeVolFlow Then
 						'The correct units for this variable are "selected" in the Gsc Variable
 					End If
 					ControlValueSolver = ControlValueSolver * SlurryFlowMultiplier
@@ -745,15 +745,15 @@ Partial Friend Class Pump
 						PumpIsControllingTransient = True
 				End Select
 
-			Case GlobalDeclarations.PumpControlTypeEnum.PumpSuctionPressure, GlobalDeclarations.PumpControlTypeEnum.CompressorSuctionPressure
+			Case PumpCtrlTypeEnum.PumpCtrlTypePressureSuction, PumpCtrlTypeEnum.PumpCtrlTypeHeadSuction
 				If GlobalDeclarations.JctObj(ParentJctIndex).IsGSCVariableTypeUsed(4) = False Then
 					'THe very confusing thing is that the control suctionPressure is entered in the OPPOSITE way from the units of  the junction Controlvaluesolver
-					If ControlType = GlobalDeclarations.PumpControlTypeEnum.CompressorSuctionPressure Then
+					If ControlType = PumpCtrlTypeEnum.PumpCtrlTypeHeadSuction Then
 						'If the control is for a compressor station then get the upstream PIPE index and convert to psi from feet within pressure at base.
 						UpstreamPipeIndex = GlobalDeclarations.JctObj(ParentJctIndex).PipeIndex(1)
 						ControlValueSolver = ControlValue * Units_Mod.Convert_To_Feet(ControlUnits)
 						SuctionElevation = SolveMod.GetPAmbientAt(GlobalDeclarations.PressureAmbientLocationEnum.UseElevation, 0, 0, GlobalDeclarations.JctObj(ParentJctIndex).JctElevation(1), 0)
-					ElseIf ControlType = GlobalDeclarations.PumpControlTypeEnum.PumpSuctionPressure Then
+					ElseIf ControlType = PumpCtrlTypeEnum.PumpCtrlTypePressureSuction Then
 						'Alternately if the controlled location is upstream of the  pump, use the suction elevation (converted to ft) to convert the gage pressure when entered to psia.
 						SuctionElevation = SolveMod.GetPAmbientAt(GlobalDeclarations.PressureAmbientLocationEnum.UseElevation, 0, 0, GlobalDeclarations.JctObj(ParentJctIndex).JctElevation(1), 0)
 						ControlValueSolver = Units_Mod.ConvertPressure(ControlValue, ControlUnits, gstrPSI_abs, SuctionElevation)

@@ -497,7 +497,7 @@ Partial Friend Class Pump_Form
                     ' No overwrite choice was made. A temp object with no references is linked to
                     ' its configuration and marked as overwrite.
                     If mvarTempRawDataOverwrite(I) = 0 And mvarTempRawDataObj(I).TempObjIndex > 0 Then
-                        If RawDataManager.Item(mvarTempRawDataObj(I).TempObjIndex).NumRefObjects = 0 Then
+                        If RawDataManager(mvarTempRawDataObj(I).TempObjIndex).NumRefObjects = 0 Then
                             FormJctObj.JPump.PumpConfig(mvarRawDataConfigIndex(I)).RawDataFileName = mvarTempRawDataObj(I).RefKey
                             mvarTempRawDataOverwrite(I) = 1
                         End If

@@ -709,7 +709,7 @@ Partial Friend Class Pump_Form
             ' IsLoadingUnits is raised only while the unit list is filled. It is cleared before
             ' ValidateControlInputs runs.
             IsLoadingUnits = True
-            LoadInitialPressureUnits(CONTROL.IP_Head, CMB_InitialPressureUnits)
+            LoadInitialPressureUnits(0, CMB_InitialPressureUnits)
             IsLoadingUnits = False
             ValidateControlInputs()
         End If
@@ -718,7 +718,7 @@ Partial Friend Class Pump_Form
         'Load the units
         If OPT_InitialPressure_Pressure.Checked Then
             IsLoadingUnits = True
-            LoadInitialPressureUnits(CONTROL.IP_Pressure, CMB_InitialPressureUnits)
+            LoadInitialPressureUnits(1, CMB_InitialPressureUnits)
             IsLoadingUnits = False
             ValidateControlInputs()
         End If

@@ -145,7 +145,7 @@ Partial Friend Class Pump_Form
     End Sub
 
     Private Sub LBL_FixedSpeedDisableInfo_Click(sender As Object, e As EventArgs)
-        ShowMessage("Controlled Pump cannot be used when Four Quadrant Curve is selected.")
+        ShowMessage("Controlled Pump cannot be used when Four Quadrant Curve is selected.", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub QG_AxisScaleChanged(sender As Object, e As AxisScaleChangedEventArgs)

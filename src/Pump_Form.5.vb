@@ -371,7 +371,7 @@ Partial Friend Class Pump_Form
             ' name is left unset and it is not registered with SetRawData.
             If ComponentData.CustomJctObj(CustomIndex).IsThereRawData(Dummy) = True Then
                 mvarRawDataFileName(i) = "None"
-                RawDataString = ComponentData.CustomJctObj(CustomIndex)(Dummy).BuildDataSetData(True)
+                RawDataString = ComponentData.CustomJctObj(CustomIndex).RawDataSet(Dummy).BuildDataSetData(True)
                 ConfigNum = 1
 
                 With mvarTempRawDataObj(i)

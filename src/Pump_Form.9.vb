@@ -266,7 +266,7 @@ Partial Friend Class Pump_Form
                 End If
                 Select Case .PumpType
                     Case GlobalDeclarations.pumptypeEnum.PumpTypeCurve
-                        If .ControlType = GlobalDeclarations.pumpcontroltypeEnum.pumpcontrolFixed Then
+                        If .ControlType = PumpCtrlTypeEnum.PumpCtrlTypeNone Then
 
                             OPT_Speed_Fixed.Checked = True
                             ' The handler is called directly because CheckedChanged does not fire
@@ -287,25 +287,25 @@ Partial Friend Class Pump_Form
                             OPT_Speed_Variable_CheckedChanged(OPT_Speed_Variable, New System.EventArgs())
 
                             Select Case .ControlType
-                                Case GlobalDeclarations.pumpcontroltypeEnum.pumpcontrolVolumetricFlowRate
+                                Case PumpCtrlTypeEnum.PumpCtrlTypeVolFlow
                                     OPT_ControlType_VolumetricFlow.Checked = True
                                     ' Each control type handler is also invoked directly, so the
                                     ' setpoint controls are rearranged even if that option was
                                     ' already selected.
                                     OPT_ControlType_VolumetricFlow_CheckedChanged(OPT_ControlType_VolumetricFlow, New System.EventArgs())
-                                Case GlobalDeclarations.pumpcontroltypeEnum.pumpcontrolMassFlowRate
+                                Case PumpCtrlTypeEnum.PumpCtrlTypeMassFlow
                                     OPT_ControlType_MassFlow.Checked = True
                                     OPT_ControlType_MassFlow_CheckedChanged(OPT_ControlType_MassFlow, New System.EventArgs)
-                                Case GlobalDeclarations.pumpcontroltypeEnum.pumpcontrolDischargeHead
+                                Case PumpCtrlTypeEnum.PumpCtrlTypeHeadDischarge
                                     OPT_ControlType_DischargeHead.Checked = True
                                     OPT_ControlType_DischargeHead_CheckedChanged(OPT_ControlType_DischargeHead, New System.EventArgs())
-                                Case GlobalDeclarations.pumpcontroltypeEnum.pumpcontrolDischargePressure
+                                Case PumpCtrlTypeEnum.PumpCtrlTypePressureDischarge
                                     OPT_ControlType_DischargePressure.Checked = True
                                     OPT_ControlType_DischargePressure_CheckedChanged(OPT_ControlType_DischargePressure, New System.EventArgs())
-                                Case GlobalDeclarations.pumpcontroltypeEnum.pumpcontrolSuctionHead
+                                Case PumpCtrlTypeEnum.PumpCtrlTypeHeadSuction
                                     OPT_ControlType_SuctionHead.Checked = True
                                     OPT_ControlType_SuctionHead_CheckedChanged(OPT_ControlType_SuctionHead, New System.EventArgs())
-                                Case GlobalDeclarations.pumpcontroltypeEnum.pumpcontrolSuctionPressure
+                                Case PumpCtrlTypeEnum.PumpCtrlTypePressureSuction
                                     OPT_ControlType_SuctionPressure.Checked = True
                                     OPT_ControlType_SuctionPressure_CheckedChanged(OPT_ControlType_SuctionPressure, New System.EventArgs())
                             End Select
@@ -718,7 +718,7 @@ Partial Friend Class Pump_Form
                             ' The first event is loaded only when the start mode is at or beyond
                             ' the single-event setting. Time-based starts leave its controls
                             ' untouched.
-                            If .AbsoluteTime < GlobalDeclarations.absolutetEnum.absolutetSingle Then
+                            If .AbsoluteTime < TRANS_INIT_SINGLE_EVENT Then
 
                             Else
                                 LoadEventsinCombo(Me.CMB_EventParameter_FirstEvent)
@@ -905,7 +905,7 @@ Partial Friend Class Pump_Form
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For I = 1 To .NumDesignAlerts
-                SaveDAIDs(I) = .DesignAlertID(I)
+                SaveDAIDs(I) = .DesignAlertSetID(I)
             Next I
 
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, AlertTypeCodes.alertPump, True)
@@ -914,7 +914,7 @@ Partial Friend Class Pump_Form
                 ' Only alerts at version 2 or later are checked in the list. IDs that are not
                 ' found in the list are skipped.
                 If .DesignAlertVersion(I) >= 2 Then
-                    j = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(I))
+                    j = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
                     If j >= 0 Then
                         LST_DesignAlerts.SetItemChecked(j, True)
                     End If

@@ -20,4 +20,23 @@ Friend Module Pump_Mod
         PressureStates = 5
     End Enum
 
+    ''' <summary>
+    ''' Control state of a junction as the solver tests it, numbered as SolveMod.PumpCtrlStateEnum:
+    ''' 0 not a pump, 1 no control, 2 off (special condition 2), 3 pressure control set but not
+    ''' active, 4 flow control, 5 pressure control active once exceeded, 6 pressure control always.
+    ''' </summary>
+    Friend Function PumpCtrlState(ByVal JctIndex As Integer) As Integer
+        If JctObj(JctIndex).JctType <> JunctionTypeEnum.PUMP Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateNotPump
+        If JctObj(JctIndex).SpecialCondition = 2 Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateOff
+        With JctObj(JctIndex).JPump
+            If .IsControlFlowPump Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateFlow
+            If .IsControlDischargePressurePump Or .IsControlSuctionPressurePump Then
+                If .ControlIfExceeded = 0 Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStatePressureAlways
+                If .IsPumpControlling Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStatePressureExceeded
+                Return SolveMod.PumpCtrlStateEnum.PumpCtrlStatePressureNotExceeded
+            End If
+        End With
+        Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateNotControlled
+    End Function
+
 End Module

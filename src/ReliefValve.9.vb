@@ -393,7 +393,7 @@ Partial Friend Class ReliefValve
 		CD.Append("," & ToSTR(CInt(API526Designation)))
 		CD.Append("," & CDecimalWrite(ToSTR(mvarFlowArea)))
 		CD.Append("," & mvarFlowAreaUnits.Trim)
-		CD.Append("," & mvarUserCvKv_XtInfo.BuildDataSetData(TRUE_))
+		CD.Append("," & mvarUserCvKv_XtInfo.BuildDataSetData(True))
 		CD.Append("," & CDecimalWrite(ToSTR(ExitTemperature)))
 		CD.Append("," & ExitTemperatureUnits.Trim)
 		

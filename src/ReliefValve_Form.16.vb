@@ -324,7 +324,7 @@ Partial Friend Class ReliefValve_Form
             ' Refilling the list drops every check, so the junction's stored alert sets are
             ' checked again. Sets no longer in the list are skipped.
             For Index = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                SetIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSet(Index))
+                SetIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(Index))
                 If SetIndex >= 0 Then
                     ' SetItemChecked raises LST_DesignAlerts_ItemCheck, which records the usage on
                     ' the junction again.

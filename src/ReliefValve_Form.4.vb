@@ -352,7 +352,7 @@ Partial Friend Class ReliefValve_Form
 
                 'don't use customjct method for rawdata - load it directly
                 FormJctObj.RawDataFileName = "None"
-                RawData = ComponentData.CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+                RawData = ComponentData.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
                 ResetCnt = 1
                 Call TempRawDataObj.ParseDataSetData(RawData, ResetCnt, True)
 

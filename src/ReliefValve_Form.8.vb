@@ -431,7 +431,7 @@ Partial Friend Class ReliefValve_Form
 			' refilled.
 			ReDim SaveDAIDs(NumSaveDAIDs)
 			For i = 1 To .NumDesignAlerts
-				SaveDAIDs(i) = .JDesignAlert(i)
+				SaveDAIDs(i) = .DesignAlertSetID(i)
 			Next i
 
 			ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
@@ -439,7 +439,7 @@ Partial Friend Class ReliefValve_Form
 			For i = 1 To .NumDesignAlerts
 				' Alerts below version 2 stay in SaveDAIDs but are not shown checked.
 				If .DesignAlertVersion(i) >= 2 Then
-					ItemIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .JDesignAlert(i))
+					ItemIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
 					If ItemIndex >= 0 Then
 						LST_DesignAlerts.SetItemChecked(ItemIndex, True)
 					End If

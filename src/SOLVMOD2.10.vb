@@ -555,7 +555,7 @@ Partial Module SOLVMOD2
                                            .OutputTemperatureStatic(PipeEndEnum.PipeOutput), -1, -1)
                         End With
                         Dim Vn As Double = SolverLegObj(LegIndex).FlowLeg / MassFlux
-                        SolverLegObj(LegIndex).FlowLeg = FlowN + 0.5 * (MassFlux * .ControlFlowVol(diaChangeEnum.diaSolver) - FlowN)
+                        SolverLegObj(LegIndex).FlowLeg = FlowN + 0.5 * (MassFlux * .FlowControlVolFlow(diaChangeEnum.diaSolver) - FlowN)
                         If Not Vn = 0 Then
                             RelError = Abs((SolverLegObj(LegIndex).FlowLeg - FlowN) / FlowN)
                         Else

@@ -401,7 +401,7 @@ Partial Module SOLVMOD2
     ''' </summary>
     Friend Sub CalcJctEnthalpies(Optional ByRef SkipIfIsothermal As Boolean = True)
         'Nov 2021 added
-        If ComponentData.SolutionData.Enthalpybalance = False Then Exit Sub
+        If ComponentData.SolutionData.EnergyBalance = False Then Exit Sub
         If AllPipesIsothermal And SkipIfIsothermal Then Exit Sub
 
         Dim PipeKey As Integer
@@ -465,7 +465,7 @@ Partial Module SOLVMOD2
                     End If
                     If sumtot <> 0.0# Then
                         .OutputEnthalpyStag = H_out_Jct / sumtot
-                        If .JctType <> JctTypeEnum.FLOWSECTION Then
+                        If .JctType <> JunctionTypeEnum.FLOWSECTION Then
 
                             ' With exactly one inflow, the stored pipe temperature is used
                             ' directly, avoiding an enthalpy-to-temperature inversion. Temperature
@@ -484,11 +484,11 @@ Partial Module SOLVMOD2
                         End If
                     Else
                         'Special check added for Flow Sections, otherwise on  the Flow Section balance Enthalpy is ziro
-                        If .JctType <> JctTypeEnum.FLOWSECTION Then
+                        If .JctType <> JunctionTypeEnum.FLOWSECTION Then
                             ' Exit and flow junctions with no inflow take the boundary
                             ' temperature, and only when concentration balance is off. Their
                             ' enthalpy follows from that temperature.
-                            If (.JctType = JctTypeEnum.EXITJUNCTION Or .JctType = JctTypeEnum.FLOWJUNCTION) And numinto = 0 Then
+                            If (.JctType = JunctionTypeEnum.EXITJUNCTION Or .JctType = JunctionTypeEnum.FLOWJUNCTION) And numinto = 0 Then
                                 If ComponentData.SolutionData.ConcentrationBalance = False Then
                                     If .JctType = GlobalDeclarations.JctTypeEnum.EXITJUNCTION Then
                                         GlobalDeclarations.JctObj(i).OutputTemperatureStag = SolveMod.TemperatureLimit(.JPresKnown.TemperatureSolver)

@@ -549,10 +549,10 @@ Partial Module SOLVMOD2
                             ' leg.
                             Dim UpMostChokedPipe As Integer = FindFirstChokedPipeInLeg(Leg)
                             If UpMostChokedPipe = CheckPipe Then
-                                If JctObj(ActiveJct).JctType = JctTypeEnum.Exit Or
-                                    JctObj(ActiveJct).JctType = JctTypeEnum.NoJunc Then
+                                If JctObj(ActiveJct).JctType = JunctionTypeEnum.Exit Or
+                                    JctObj(ActiveJct).JctType = JunctionTypeEnum.NoJunc Then
                                     .ChokeStatus = ChokeParams.CHOKE_UNIQUE
-                                ElseIf (JctObj(ActiveJct).JctType = JctTypeEnum.SprayJct Or Is_Exit_Type(ActiveJct)) And
+                                ElseIf (JctObj(ActiveJct).JctType = JunctionTypeEnum.SPRAY Or Is_Exit_Type(ActiveJct)) And
                                         .LegType < 8 And
                                         JctObj(ActiveJct).NumOpenLegsAtJct = 1 Then
                                     .ChokeStatus = ChokeParams.CHOKE_UNIQUE
@@ -582,10 +582,10 @@ Partial Module SOLVMOD2
                     If .ChokeStatus = ChokeParams.CHOKED_REGULAR Then
                         Dim UpMostChokedPipe As Integer = FindFirstChokedPipeInLeg(Leg)
                         If UpMostChokedPipe = CheckPipe Then
-                            If JctObj(ActiveJct).JctType = JctTypeEnum.Exit Or
-                                JctObj(ActiveJct).JctType = JctTypeEnum.NoJunc Then
+                            If JctObj(ActiveJct).JctType = JunctionTypeEnum.Exit Or
+                                JctObj(ActiveJct).JctType = JunctionTypeEnum.NoJunc Then
                                 .ChokeStatus = ChokeParams.CHOKE_UNIQUE
-                            ElseIf (JctObj(ActiveJct).JctType = JctTypeEnum.SprayJct Or Is_Exit_Type(ActiveJct)) And
+                            ElseIf (JctObj(ActiveJct).JctType = JunctionTypeEnum.SPRAY Or Is_Exit_Type(ActiveJct)) And
                                     .LegType < 8 And
                                     JctObj(ActiveJct).NumOpenLegsAtJct = 1 Then
                                 .ChokeStatus = ChokeParams.CHOKE_UNIQUE
@@ -623,7 +623,7 @@ Partial Module SOLVMOD2
 
                     CheckPipeEP = FindPipeEndpoint(CheckPipe, OppositeJct)
 
-                    If JctObj(OppositeJct).JctType = JctTypeEnum.SprayJct _
+                    If JctObj(OppositeJct).JctType = JunctionTypeEnum.SPRAY _
                             And JctObj(OppositeJct).NumOpenLegsAtJct = 1 _
                             And JctObj(OppositeJct).CdASolverExists Then
 

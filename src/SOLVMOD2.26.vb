@@ -29,7 +29,7 @@ Partial Module SOLVMOD2
             ' Mixture concentrations must be set before the property call, or the lookup uses the
             ' previous object's composition.
             Call Chempak.AFTSetConcentrations(SolveMod.NumberOfPureFluids, Pipe, objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
-            Gam = Chempak.AFTGetChempakPropertyPT(Chempak.Property_Type_Enum.PT_GAMMA, p, T, 0, used, 0, True, Chempak.Solid_Input_Flag.NORMAL_VALUE)
+            Gam = Chempak.AFTGetChempakPropertyPT(SolveMod.ChempakConstants.CP_GAMMA, p, T, 0, used, 0, True, 1)
 
         ElseIf SystemData.DatabaseSource = enumProgramFluid.APP_FLUID_STEAM Then  '980128
 

@@ -17,7 +17,7 @@ Partial Module SOLVMOD2
         Dim Flow2 As Double, JctIsKv As Boolean = False
         Dim CvValue As Single
 
-        If (JctObj(JctIndex).JctType = JctTypeEnum.jctCONTROL_VALVE) Then
+        If (JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE) Then
             If (JctObj(JctIndex).JControlValve.OpenPctInfo.NumValidYDataPoints(1) > 1) Then
                 If JctObj(JctIndex).JControlValve.LossType = LossTypeEnum.losstypeCV_OR_KV Then
                     ' Table values are Kv here, and each is converted to Cv before the flow is
@@ -27,7 +27,7 @@ Partial Module SOLVMOD2
             Else
                 Exit Function
             End If
-        ElseIf (JctObj(JctIndex).JctType = JctTypeEnum.jctVALVE) Then
+        ElseIf (JctObj(JctIndex).JctType = JunctionTypeEnum.VALVE) Then
             If (JctObj(JctIndex).JValve.OpenPctInfo.NumValidYDataPoints(1) > 1) Then
                 If JctObj(JctIndex).JValve.LossType = LossTypeEnum.losstypeCV_OR_KV Then
                     JctIsKv = True
@@ -44,10 +44,10 @@ Partial Module SOLVMOD2
 
         ' With no flow there is nothing to match, so the last coefficient is kept.
         If FlowPipe = 0.0 Then
-            If (JctObj(JctIndex).JctType = JctTypeEnum.jctCONTROL_VALVE) Then
+            If (JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE) Then
                 Cv_or_Kv_From_ControlValveTable = JctObj(JctIndex).JControlValve.LastCv
                 Exit Function
-            ElseIf (JctObj(JctIndex).JctType = JctTypeEnum.jctVALVE) Then
+            ElseIf (JctObj(JctIndex).JctType = JunctionTypeEnum.VALVE) Then
                 Cv_or_Kv_From_ControlValveTable = JctObj(JctIndex).JValve.LastCv
                 Exit Function
             End If
@@ -153,7 +153,7 @@ Partial Module SOLVMOD2
         EndJ1 = 2
 
         With JctObj(JctIndex)
-            If .JctType = JctTypeEnum.jctVALVE Then
+            If .JctType = JunctionTypeEnum.VALVE Then
                 If .JValve.LossType = LossTypeEnum.losstypeNUMBER_OF_VELOCITY_HEADS Then
                     ' The multiplier applies only when CvKvFromTable is 0. A value taken from the
                     ' table is used as stored.
@@ -177,7 +177,7 @@ Partial Module SOLVMOD2
                     CvIsEstimated = False
                     Exit Function
                 End If
-            ElseIf .JctType = JctTypeEnum.jctCHECK_VALVE Then
+            ElseIf .JctType = JunctionTypeEnum.CHECK_VALVE Then
                 If .JCheckValve.LossType = LossTypeEnum.losstypeNUMBER_OF_VELOCITY_HEADS Then
                     Cv_From_K_Arrow = .JCheckValve.LossValue(GlobalDeclarations.diaChangeEnum.diaSolver) * .JCheckValve.LossMultiplierValue
                     CvIsEstimated = False
@@ -188,7 +188,7 @@ Partial Module SOLVMOD2
                     CvIsEstimated = False
                     Exit Function
                 End If
-            ElseIf .JctType = JctTypeEnum.jctRELIEF_VALVE Then               'relief valve
+            ElseIf .JctType = JunctionTypeEnum.RELIEF_VALVE Then               'relief valve
                 'allow user entered values to override; this would be useful in a perfectly-balanced valve
                 If .JReliefValve.LossType = LossTypeEnum.losstypeNUMBER_OF_VELOCITY_HEADS Then
                     Cv_From_K_Arrow = .JReliefValve.LossValue(GlobalDeclarations.diaChangeEnum.diaSolver) * .JReliefValve.LossMultiplierValue
@@ -260,7 +260,7 @@ Partial Module SOLVMOD2
                         End If
                     End If
                 End If
-            ElseIf .JctType = JctTypeEnum.jctCONTROL_VALVE Then
+            ElseIf .JctType = JunctionTypeEnum.CONTROL_VALVE Then
                 ' Only table-model or closed control valves take a direct value. Other control
                 ' valve states are estimated below.
                 If (.ModelStatus = JctModelStatusEnum.JctValveTypeTable Or .ModelStatus = JctModelStatusEnum.JctControlValveClosed) Then
@@ -350,7 +350,7 @@ Partial Module SOLVMOD2
         End If
 
         If Pipe2 > 0 Then
-            If (JctObj(JctIndex).JctType = JctTypeEnum.jctRELIEF_VALVE) AndAlso (JctObj(JctIndex).JReliefValve.ValveType = JctreliefvalveEnum.outletvalvevalve) Then
+            If (JctObj(JctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE) AndAlso (JctObj(JctIndex).JReliefValve.ValveType = JctreliefvalveEnum.outletvalvevalve) Then
                 PStatic2 = JctObj(JctIndex).JReliefValve.BackPressureSolver
             Else
                 With PipeObj(Pipe2)
@@ -491,7 +491,7 @@ RESIZE_ERROR_HANDLER:
                 End If
             End If
 
-            If (JctObj(jctindex).JctType = JctTypeEnum.jctCOMPRESSOR And JctIsFlowPump(jctindex) = False) Then
+            If (JctObj(jctindex).JctType = JunctionTypeEnum.jctCOMPRESSOR And JctIsFlowPump(jctindex) = False) Then
 
                 flow = PipeObj(JctObj(jctindex).PipeIndex(1)).OutputFlowPipe
                 ' The compressor pressure change takes the sign of the flow, so reverse flow

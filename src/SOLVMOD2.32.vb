@@ -203,7 +203,7 @@ Partial Module SOLVMOD2
             ' Cancellation is polled on the first pass and then every sixth one (1, 7, 13, ...).
             If Iter > LastGoodIter + 5 Or Iter = 1 Then
                 LastGoodIter = Iter
-                If CancelSolver() = Tristate.TristateTrue Then Exit Sub
+                If CancelSolver() = TriState.True Then Exit Sub
             End If
 
         Loop

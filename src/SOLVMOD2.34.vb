@@ -545,7 +545,7 @@ Partial Module SOLVMOD2
         Dim towardPipe As Integer
         Dim awayPipe As Integer
 
-        With JctObj.Item(JctIndex)
+        With JctObj(JctIndex)
             IdxRadials = .NumberOfPipes
             NetMassFlow = 0.0R
             NetEnergyFlow = 0.0R
@@ -559,10 +559,10 @@ Partial Module SOLVMOD2
                 awayPipe = If(eRad > 0, 2, 1)
                 direction = Math.Sign(eRad)
 
-                massFlow = direction * PipeObj.Item(towardPipe).OutputFlowPipe
+                massFlow = direction * PipeObj(towardPipe).OutputFlowPipe
                 ' Enthalpy is always taken at the pipe end meeting the junction, whichever way the
                 ' flow runs.
-                massEnergy = massFlow * PipeObj.Item(towardPipe).OutputEnthalpyStag(awayPipe)
+                massEnergy = massFlow * PipeObj(towardPipe).OutputEnthalpyStag(awayPipe)
 
                 'Determine NetMassFlow for this junction
                 NetMassFlow = NetMassFlow + massFlow

@@ -252,13 +252,13 @@ Partial Module SOLVMOD2
                         With JctObj(JctNum)
                             'Get the fluid name for the object type
                             Select Case .JctType
-                                Case JctTypeEnum.Jct_Tank
+                                Case JunctionTypeEnum.TANK
                                     FluidName = .JTank.FluidName
-                                Case JctTypeEnum.Jct_PressureKnown
+                                Case JunctionTypeEnum.PRESSURE_KNOWN
                                     FluidName = .JPresKnown.FluidName
-                                Case JctTypeEnum.Jct_FlowKnown
+                                Case JunctionTypeEnum.FLOW_KNOWN
                                     FluidName = .JFlowKnown.FluidName
-                                Case JctTypeEnum.Jct_Branch
+                                Case JunctionTypeEnum.BRANCH
                                     FluidName = .JBranch.FluidName
                             End Select
 
@@ -285,7 +285,7 @@ Partial Module SOLVMOD2
 
                 ' An attached vent with SpecialCondition 0 always makes the mixture non-uniform,
                 ' whatever the fluid names say.
-                If JctObj(JctNum).JctType = JctTypeEnum.Jct_AttachedVent And JctObj(JctNum).SpecialCondition = 0 Then MixtureIsUniform = False
+                If JctObj(JctNum).JctType = JunctionTypeEnum.Jct_AttachedVent And JctObj(JctNum).SpecialCondition = 0 Then MixtureIsUniform = False
 
             Next JctNum
 
@@ -376,7 +376,7 @@ Partial Module SOLVMOD2
             ' used.
             If NumberOfPureFluids > 1 Then UpdateSTPConditions(Pipe, ComponentData.objtypesEnum.objtypePipe)
             P1 = PressureLimit(P1)
-            TUpdated = Fluid_Mod.RefProp.GetProperty_FromPT(RefProp.DynamicPropertyEnum.SonicVelocity, P1, T1, PipeObj(Pipe).FluidComposition, 1, False, False, "")
+            TUpdated = RefProp.GetProperty_FromPT(RefProp.DynamicPropertyEnum.SonicVelocity, P1, T1, PipeObj(Pipe).FluidComposition, 1, False, False, "")
             SonicVelocity = TUpdated
         ElseIf SystemData.DatabaseSource = SystemGasPropertyAccessEnum.chempak AndAlso SystemData.SonicSpeedAccuracy = SonicSpeedAccuracyEnum.Accurate Then
             'Sonic Speed requires a central derivative of pressure vs density, for this to be done,
@@ -675,7 +675,7 @@ Partial Module SOLVMOD2
                         ' Only two-pipe junctions that are not special-event, valve-member or
                         ' attached-vent junctions are checked. Branches are checked only when
                         ' FlowJct is 0.
-                        If (Not JctObj(JctNum).JctType = JctTypeEnum.Jct_Special_Event) And (Not JctObj(JctNum).JctType = JctTypeEnum.Jct_ValveMember) And ((Not JctObj(JctNum).JctType = JctTypeEnum.Jct_Branch) Or JctObj(JctNum).FlowJct = 0.0) And (Not JctObj(JctNum).JctType = JctTypeEnum.Jct_AttachedVent) Then
+                        If (Not JctObj(JctNum).JctType = JunctionTypeEnum.Jct_Special_Event) And (Not JctObj(JctNum).JctType = JunctionTypeEnum.Jct_ValveMember) And ((Not JctObj(JctNum).JctType = JunctionTypeEnum.BRANCH) Or JctObj(JctNum).FlowJct = 0.0) And (Not JctObj(JctNum).JctType = JunctionTypeEnum.Jct_AttachedVent) Then
                             Dim iscHID As Boolean = True
                             If CheckSameEnthalpyInOutPipes(JctNum, iscHID) = False Then
                                 ' One junction with unequal in/out enthalpy undoes the converged

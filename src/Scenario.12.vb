@@ -122,7 +122,7 @@ Partial Friend Class Scenario
 
         Select Case CopyLevel
             Case SolutionControlSameAsParentSection.Tolerance, SolutionControlSameAsParentSection.ALL
-                With SolutionControlData.bhm
+                With SolutionControlData.SolutionCtrlInfo
                     .PressureType = mvarParentSolutionCtrl.PressureType
                     .AbsPressureType = mvarParentSolutionCtrl.AbsPressureType
                     .AbsPressure = mvarParentSolutionCtrl.AbsPressure
@@ -150,7 +150,7 @@ Partial Friend Class Scenario
 
         Select Case CopyLevel
             Case SolutionControlSameAsParentSection.Relaxation, SolutionControlSameAsParentSection.ALL
-                With SolutionControlData.bhm
+                With SolutionControlData.SolutionCtrlInfo
                     .RelaxationType = mvarParentSolutionCtrl.RelaxationType
                     .FlowRelaxation = mvarParentSolutionCtrl.FlowRelaxation
                     .PressureRelaxation = mvarParentSolutionCtrl.PressureRelaxation
@@ -162,7 +162,7 @@ Partial Friend Class Scenario
 
         Select Case CopyLevel
             Case SolutionControlSameAsParentSection.Iterations, SolutionControlSameAsParentSection.ALL
-                With SolutionControlData.bhm
+                With SolutionControlData.SolutionCtrlInfo
                     .MaxIterations = mvarParentSolutionCtrl.MaxIterations
                     .Max_Local_Iterations = mvarParentSolutionCtrl.Max_Local_Iterations
                     .MaxIterBetweenFlowChangeLowering = mvarParentSolutionCtrl.MaxIterBetweenFlowChangeLowering
@@ -177,7 +177,7 @@ Partial Friend Class Scenario
 
         Select Case CopyLevel
             Case SolutionControlSameAsParentSection.TemperaturePressureLimits, SolutionControlSameAsParentSection.ALL
-                With SolutionControlData.bhm
+                With SolutionControlData.SolutionCtrlInfo
                     .MaxTemperatureLimit = mvarParentSolutionCtrl.MaxTemperatureLimit
                     .MinTemperatureLimit = mvarParentSolutionCtrl.MinTemperatureLimit
                     .MaxMinTemperatureLimitUnits = mvarParentSolutionCtrl.MaxMinTemperatureLimitUnits
@@ -189,7 +189,7 @@ Partial Friend Class Scenario
         End Select
 
         If SolutionControlSameAsParentSection.AdvancedControls Or CopyLevel = SolutionControlSameAsParentSection.ALL Then
-            With SolutionControlData.bhm
+            With SolutionControlData.SolutionCtrlInfo
                 .UseRecommendedMethod = mvarParentSolutionCtrl.UseRecommendedMethod
                 .SolutionMethod = mvarParentSolutionCtrl.SolutionMethod
                 .MachSize = mvarParentSolutionCtrl.MachSize
@@ -210,7 +210,7 @@ Partial Friend Class Scenario
 
         Select Case CopyLevel
             Case SolutionControlSameAsParentSection.AdvancedControls, SolutionControlSameAsParentSection.ALL
-                With SolutionControlData.bhm
+                With SolutionControlData.SolutionCtrlInfo
                     .FlowBalance = mvarParentSolutionCtrl.FlowBalance
                     .EnergyBalance = mvarParentSolutionCtrl.EnergyBalance
                     .GSRelax = mvarParentSolutionCtrl.GSRelax

@@ -494,7 +494,7 @@ Partial Friend Class Scenario
             ' Copied from parent to scenario, then from scenario to GSCSettings, so both end up
             ' holding the parent's solution settings.
             Call ScenarioGSCCtrl.CopyMeFrom(mvarParentOptCtrl)
-            Call GSCSettings.bhl.CopyMeFrom(ScenarioGSCCtrl)
+            Call GSCSettings.GoalSeekControl.CopyMeFrom(ScenarioGSCCtrl)
         End If
 
 	End Sub

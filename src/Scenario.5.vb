@@ -267,7 +267,7 @@ Partial Friend Class Scenario
     ''' Me.FullPath must already be set, because the tag duplication and the scenario index lookup
     ''' below both go by it.
     ''' </summary>
-    Friend Sub CopyMeFrom(ByRef OtherScenario As Scenario, ByRef DoPipeJcts As Boolean)
+    Friend Sub CopyMeFrom(ByRef OtherScenario As Scenario, Optional ByRef DoPipeJcts As Boolean = False)
         'When a new scenario is added to an existing project, we need to:
         '   make a copy of the existing parent scenario
         '   add the edit scenario to the project and then immediately make it the edit scenario

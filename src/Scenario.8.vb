@@ -516,7 +516,7 @@ ErrHandler:
 				' for the source product.
 				If mvarSettingsData(settingKey) = "0" Then
 					If OrigFileAppNum = appNumbers.appNumberFathom Then
-						mvarSettingsData(settingKey) = ToSTR(analysisTypeEnum.analysisTypeSteadyState)
+						mvarSettingsData(settingKey) = ToSTR(analysisTypeEnum.analysisTypeSteady)
 					ElseIf OrigFileAppNum = appNumbers.appNumberImpulse Then
 						mvarSettingsData(settingKey) = ToSTR(analysisTypeEnum.analysisTypeTransientSimple)
 					End If

@@ -302,7 +302,7 @@ Partial Friend Class ScenarioManager
         ' Example: "Base/Alt/Run" gives 2; a path with no "/" gives 0.
         Return ScenarioPathName.Split("/"c).Length - 1
     End Function
-    Friend Sub PromoteChild(ByRef ChildScenarioIndex As Int32, ByRef CalledFromScenarioManagerForm As Boolean)
+    Friend Sub PromoteChild(ByRef ChildScenarioIndex As Int32, Optional ByRef CalledFromScenarioManagerForm As Boolean = False)
         If EXE_Mode Then On Error Resume Next
 
         Dim GrandParentPath As String
@@ -675,7 +675,7 @@ Partial Friend Class ScenarioManager
         s = Nothing
     End Sub
 
-    Friend Sub UpdateCurrentScenario(ByRef UpdateChildren As Boolean, Optional ByVal UpdateStatus As Boolean = True, Optional ByVal Threaded As Boolean = False)
+    Friend Sub UpdateCurrentScenario(Optional ByRef UpdateChildren As Boolean = True, Optional ByVal UpdateStatus As Boolean = True, Optional ByVal Threaded As Boolean = False)
         If EXE_Mode Then On Error Resume Next
 
         ' mvarCurrentNumber 0 means no scenario is current, and nothing is updated.

@@ -609,7 +609,7 @@ Partial Friend Class Screen_Form
             TempRawDataObj = Nothing
             TempRawDataObj = New RawDataSet
             FormJctObj.RawDataFileName = "None"
-            dataBuffer = ComponentData.CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+            dataBuffer = ComponentData.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
             DataSetIndex = 1
 
             TempRawDataObj.ParseDataSetData(dataBuffer, DataSetIndex, True)

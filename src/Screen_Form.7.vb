@@ -184,14 +184,14 @@ Partial Friend Class Screen_Form
             ' still has one element.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlertID(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next i
             DesignAlertMgr.FillDesignAlertCheckedList(Me.LST_DesignAlerts, 1, False)
             For i = 1 To .NumDesignAlerts
                 ' Only alerts of version 2 or higher are shown checked. SaveDAIDs above keeps
                 ' every ID regardless of version.
                 If .DesignAlertVersion(i) >= 2 Then
-                    j = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .DesignAlertID(i))
+                    j = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .DesignAlertSetID(i))
                     If j >= 0 Then Me.LST_DesignAlerts.SetItemChecked(j, True)
                 End If
             Next

@@ -418,7 +418,7 @@ Partial Friend Class Screen_Form
 		ValidateInput(TXT_Loss, New List(Of Func(Of String)) From {
 			Function() If(OPT_ScreenType_User.Checked, ValidateRequiredInput(TXT_Loss), Nothing),
 			Function() ValidateNumericInput(TXT_Loss),
-			Function() ValidateParameterMagnitude(TXT_Loss, If(OPT_Loss_KConstant.Checked, "Loss Factor", "Discharge Coefficient"), 0, CType(If(OPT_Loss_KConstant.Checked, magnitudeValueTypeEnum.magnitudeGreaterThan, magnitudeValueTypeEnum.magnitudeLessThan), magnitudeValueTypeEnum), 0, magnitudeValueTypeEnum.magnitudeNoMinimum)
+			Function() ValidateParameterMagnitude(TXT_Loss, If(OPT_Loss_KConstant.Checked, "Loss Factor", "Discharge Coefficient"), 0, CType(If(OPT_Loss_KConstant.Checked, magnitudeValueTypeEnum.magnitudeGreaterThan, magnitudeValueTypeEnum.magnitudeGreaterThan), magnitudeValueTypeEnum), 0, magnitudeValueTypeEnum.magnitudeNoMinimum)
 		}, TTP_InputInvalid)
 
 		ValidateInput(TXT_InitialPressure, New List(Of Func(Of String)) From {

@@ -873,7 +873,7 @@ Friend Class SelectedObjects
         ''' </summary>
         Friend Sub EndLabelMovement(ByVal EndLocation As PointF)
             LabelMovement = Tuple.Create(LabelMovement.Item1, Tuple.Create(LabelMovement.Item2.Item1, EndLocation))
-            GlobalDeclarations.UndoRedoManager.AddAction_LabelMovement(LabelMovement.Item1.Item1, LabelMovement.Item1.Item2, LabelMovement.Item2.Item1, LabelMovement.Item2.Item2)
+            GlobalDeclarations.UndoRedoManager.AddAction_LabelMovement(LabelMovement.Item1.Item1, LabelMovement.Item1.Item2, LabelMovement.Item2.Item1, LabelMovement.Item2.Item2, UndoRedoMgr.ActionSetTypeEnum.actionSetWkspcMovement)
             GlobalDeclarations.UndoRedoManager.FinalizeUndoSet()
 
         End Sub

@@ -49,7 +49,7 @@ Public Class SelteVel
     End Get
   End Property
 
-  Public Sub RENVEVIAListAdd(DisplayName As String, InternalName As String, value As Integer)
+  Public Sub RENVEVIAListAdd(DisplayName As String, InternalName As String, Optional value As Integer = 0)
     RENVEVIAList.Add(New AFTListPairItem(DisplayName, InternalName, value))
   End Sub
   Public Sub RENVEVIAListInsert(LineNum As Integer, DisplayName As String, InternalName As String, value As Integer)

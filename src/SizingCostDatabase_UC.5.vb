@@ -63,13 +63,13 @@ Partial Class SizingCostDatabase_UC
 
 
                             For j = 1 To WkspGroups.NumGroups
-                                If WkspGroups.Item(j).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                                If WkspGroups.Group(j).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
 
                                     .AddItem("")
                                     .InitCellDataStructForRow(.Rows - 1)
                                     .IsSubtotal(.Rows - 1) = True
                                     .RowOutlineLevel(.Rows - 1) = -1
-                                    .TextMatrix(.Rows - 1, 0) = "        " & WkspGroups.Item(j).GroupName
+                                    .TextMatrix(.Rows - 1, 0) = "        " & WkspGroups.Group(j).GroupName
                                     .RowData(.Rows - 1) = dbGRDModifyPipeRowTypeEnum.rowCostGroup
                                     ' Stores the group's position counting common-size groups
                                     ' only, zero-based. Example: with groups 1 and 3 common-size
@@ -88,45 +88,45 @@ Partial Class SizingCostDatabase_UC
                                     '--------------------------------------
                                     GroupHasOptimizePipe = False
 
-                                    For k = 1 To WkspGroups.Item(j).NumPipes
-                                        If PipeObj(WkspGroups.Item(j).PipeIndex(k)).OptimizeFlag > 1 Then
+                                    For k = 1 To WkspGroups.Group(j).NumPipes
+                                        If PipeObj(WkspGroups.Group(j).PipeIndex(k)).OptimizeFlag > 1 Then
                                             ' The flag only keeps a pipe out of the Not in Group
                                             ' list. A pipe in more than one common-size group is
                                             ' listed under each of them. Pipes with OptimizeFlag
                                             ' of 1 or less are neither flagged nor listed anywhere
                                             ' in this branch.
-                                            GroupPipesFlag(WkspGroups.Item(j).PipeIndex(k)) = True
+                                            GroupPipesFlag(WkspGroups.Group(j).PipeIndex(k)) = True
                                             GroupHasOptimizePipe = True
                                             .AddItem("")
                                             .InitCellDataStructForRow(.Rows - 1)
                                             .IsSubtotal(.Rows - 1) = False
                                             .RowOutlineLevel(.Rows - 1) = 1
-                                            .TextMatrix(.Rows - 1, 0) = "        " & PipeObj(WkspGroups.Item(j).PipeIndex(k)).NumberAndName(True, 1, True)
+                                            .TextMatrix(.Rows - 1, 0) = "        " & PipeObj(WkspGroups.Group(j).PipeIndex(k)).NumberAndName(True, 1, True)
 
-                                            .RowData(.Rows - 1) = WkspGroups.Item(j).PipeIndex(k)
+                                            .RowData(.Rows - 1) = WkspGroups.Group(j).PipeIndex(k)
 
                                             'cost settings from pipe database
-                                            .TextMatrix(.Rows - 1, 2) = PipeObj(WkspGroups.Item(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial).ToString
+                                            .TextMatrix(.Rows - 1, 2) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial).ToString
                                             ' Column 5 for pipes calls GetCostMult with no cost
                                             ' type, unlike pump rows, which pass the operation
                                             ' type.
-                                            .TextMatrix(.Rows - 1, 3) = PipeObj(WkspGroups.Item(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation).ToString
-                                            .TextMatrix(.Rows - 1, 4) = PipeObj(WkspGroups.Item(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance).ToString
-                                            .TextMatrix(.Rows - 1, 5) = PipeObj(WkspGroups.Item(j).PipeIndex(k)).GetCostMult().ToString
+                                            .TextMatrix(.Rows - 1, 3) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation).ToString
+                                            .TextMatrix(.Rows - 1, 4) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance).ToString
+                                            .TextMatrix(.Rows - 1, 5) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult().ToString
 
                                             SetGridCellColor(GRD_DBModify, SystemColors.ControlLight, .Rows - 1, 7, .Rows - 1, 8)
 
                                             ' A start year at or below -9999 counts as unset and
                                             ' is shown as 0.
-                                            If PipeObj(WkspGroups.Item(j).PipeIndex(k)).ServiceStart > -9999.0# Then
-                                                .TextMatrix(.Rows - 1, 9) = PipeObj(WkspGroups.Item(j).PipeIndex(k)).ServiceStart.ToString()
+                                            If PipeObj(WkspGroups.Group(j).PipeIndex(k)).ServiceStart > -9999.0# Then
+                                                .TextMatrix(.Rows - 1, 9) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).ServiceStart.ToString()
                                             Else
                                                 .TextMatrix(.Rows - 1, 9) = "0"
 
                                             End If
 
-                                            If PipeObj(WkspGroups.Item(j).PipeIndex(k)).ServiceEnd > -9999.0# Then
-                                                .TextMatrix(.Rows - 1, 10) = PipeObj(WkspGroups.Item(j).PipeIndex(k)).ServiceEnd.ToString()
+                                            If PipeObj(WkspGroups.Group(j).PipeIndex(k)).ServiceEnd > -9999.0# Then
+                                                .TextMatrix(.Rows - 1, 10) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).ServiceEnd.ToString()
                                             Else
                                                 ' An unset end year falls back to the system life.
                                                 ' Example: with a SystemLife of 50 the cell shows

@@ -377,7 +377,7 @@ Partial Friend Class SizingSummary_Form
                     ' Only pump junctions are listed here. The general junction section leaves out
                     ' pumps and control valves, so each junction shows only under its own
                     ' category.
-                    If JctObj(JctIndex).JctType = JctTypeEnum.JPUMP Then
+                    If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
                         With JctObj(JctIndex).JPump
                             For J = 1 To .NumConstraints
                                 ConstraintSetIndex = PumpConstraints.GetConstraintSetIndex(.ConstraintName(J))
@@ -401,7 +401,7 @@ Partial Friend Class SizingSummary_Form
                                                   "Control Valve Design Requirements", 2, Nothing)
                 ParentNode.Tag = NodeParentCV
                 For Index = 1 To .NumConstraintSets
-                    CntJcts = NumJctsUsingConstraint(.ConstraintSet(Index).SetName, JctTypeEnum.JCONTROLVALVE)
+                    CntJcts = NumJctsUsingConstraint(.ConstraintSet(Index).SetName, JunctionTypeEnum.CONTROL_VALVE)
                     Dim Node = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeDesignRequirementsControlValve, CVConstraints.ConstraintSet(Index).SetName, True)
                     NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, "", CVSetKey & ToSTR(Index),
                                                       CVConstraints.ConstraintSet(Index).SetName,
@@ -411,7 +411,7 @@ Partial Friend Class SizingSummary_Form
                 'Now add all the control valves which use each constraint
                 For Index = 1 To MaxJctIndex
                     JctIndex = JctIndexes(Index)
-                    If JctObj(JctIndex).JctType = JctTypeEnum.JCONTROLVALVE Then
+                    If JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                         With JctObj(JctIndex).JControlValve
                             For J = 1 To .NumConstraints
                                 ConstraintSetIndex = CVConstraints.GetConstraintSetIndex(.ConstraintName(J))
@@ -446,8 +446,8 @@ Partial Friend Class SizingSummary_Form
                     JctIndex = JctIndexes(Index)
                     With JctObj(JctIndex).SpecificJunctionType
                         ' VB's And evaluates all three conditions, not just the first.
-                        If .JctHasConstraints And JctObj(JctIndex).JctType <> JctTypeEnum.JPUMP _
-                                                   And JctObj(JctIndex).JctType <> JctTypeEnum.JCONTROLVALVE Then
+                        If .JctHasConstraints And JctObj(JctIndex).JctType <> JunctionTypeEnum.PUMP _
+                                                   And JctObj(JctIndex).JctType <> JunctionTypeEnum.CONTROL_VALVE Then
                             For J = 1 To .NumConstraints
                                 ConstraintSetIndex = JctConstraints.GetConstraintSetIndex(.ConstraintName(J))
                                 Text = JctSetKey & ToSTR(ConstraintSetIndex)

@@ -445,14 +445,14 @@ Partial Module SolveMod
 
             With JctObj
                 For JctIndex = 1 To MaxJctIndex
-                    Call .item(JctIndex).SetupInitialSolverData(SolverType, ClearMessagesFlag)
+                    Call JctObj(JctIndex).SetupInitialSolverData(SolverType, ClearMessagesFlag)
                 Next
             End With
 
             ' Pipes are set up after all junctions.
             With PipeObj
                 For PipeIndex = 1 To MaxPipeIndex
-                    Call .item(PipeIndex).SetupInitialSolverData(SolverType)
+                    Call PipeObj(PipeIndex).SetupInitialSolverData(SolverType)
                 Next
             End With
 
@@ -505,7 +505,7 @@ Partial Module SolveMod
 
     Private Sub CalcFrictionFactorConstants(PipeIndex As Integer, Optional CopyFromPipeIndex As Integer = 0)
 
-        Dim PipeObj_ As Pipe_Cls = PipeObj.item(PipeIndex)
+        Dim PipeObj_ As Pipe_Cls = PipeObj(PipeIndex)
         Dim fTransitional As Single
         Dim fTurbulent As Single
 

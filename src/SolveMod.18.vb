@@ -106,7 +106,7 @@ Partial Module SolveMod
                 ReDim Value(EOrderIndx)
             End If
             For AlertObjIndx = 1 To JctObj(EOrderIndx).NumDesignAlerts
-                DAIndx = DesignAlertMgr.GetDAIndexFromSetID(JctObj(EOrderIndx).DASetID(AlertObjIndx))
+                DAIndx = DesignAlertMgr.GetDAIndexFromSetID(JctObj(EOrderIndx).DesignAlertSetID(AlertObjIndx))
                 ' Alert sets of other object types are ignored here even when listed on a
                 ' junction.
                 If DesignAlertMgr.DesignAlertSet(DAIndx).DASetObjType = objtypesEnum.objtypeJct Then

@@ -74,7 +74,7 @@ Partial Module SolveMod
             If JctObj(j).NumDesignAlerts > 0 Then ReDim AlertViolatingValue(JunctionsIndex(i))
             For ctr = 1 To JctObj(j).NumDesignAlerts
                 ' The stored alert set ID is mapped to its position in DesignAlertSet.
-                n = ComponentData.DesignAlertMgr.GetDAIndexFromSetID(JctObj(j).GetDAListArray(ctr))
+                n = ComponentData.DesignAlertMgr.GetDAIndexFromSetID(JctObj(j).DesignAlertSetID(ctr))
                 Select Case ComponentData.DesignAlertMgr.DesignAlertSet(n).DASetObjType
                         ' Only heat exchanger summary alert sets are handled here. Other set types
                         ' on the junction are passed over.

@@ -29,7 +29,7 @@ Partial Module SolveMod
                 ErrorCode = 4
                 ErrorMessageDefined = False
                 Return GetSpecialOutputFlags(ErrorCode, ErrorMessageDefined)
-            ElseIf (.JctType = JctTypeEnum.jcttypeCheckValve And .SpecialConditionSolver = SpecialJctConditionEnum.specialjctcondFullyClosed) Or
+            ElseIf (.JctType = JunctionTypeEnum.CHECK_VALVE And .SpecialConditionSolver = SpecialJctConditionEnum.specialjctcondFullyClosed) Or
                 (Not String.IsNullOrEmpty(.JctClosedBy) And .SolutionStatus <> JctSolutionStatusEnum.jctsolutionstatusNotSolved) Then
                 ErrorCode = 3
                 ErrorMessageDefined = False
@@ -37,15 +37,15 @@ Partial Module SolveMod
             End If
 
             ' Set DP to zero for a downstream pressure boundary condition
-            If .JctType = JctTypeEnum.jcttypeBoundary Then
+            If .JctType = JunctionTypeEnum.jcttypeBoundary Then
                 Return 0
             ' Two-pipe inline junctions not handled below use the stagnation pressure at the
             ' upstream pipe end minus that at the downstream end.
-            ElseIf .JctType <> JctTypeEnum.jcttypeBC And .JctType <> JctTypeEnum.jcttypeBC_Flow And .JctType <> JctTypeEnum.jcttypeCV_2Pipes And
-                .JctType <> JctTypeEnum.jcttypeCV_1Pipe And .JctType <> JctTypeEnum.jcttypeTee And .JctType <> JctTypeEnum.jcttypeSpray _
-                And .JctType <> JctTypeEnum.jcttypeHeatExchanger And .JctType <> JctTypeEnum.jcttypePurge And .JctType <> JctTypeEnum.jcttypeSource And
-                .JctType <> JctTypeEnum.jcttypeSilencer And .JctType <> JctTypeEnum.jcttypeTurbo And
-                .JctType <> JctTypeEnum.jcttypePumpSubmerged _
+            ElseIf .JctType <> JunctionTypeEnum.jcttypeBC And .JctType <> JunctionTypeEnum.jcttypeBC_Flow And .JctType <> JunctionTypeEnum.jcttypeCV_2Pipes And
+                .JctType <> JunctionTypeEnum.jcttypeCV_1Pipe And .JctType <> JunctionTypeEnum.TEE_AND_WYE And .JctType <> JunctionTypeEnum.SPRAY _
+                And .JctType <> JunctionTypeEnum.HEAT_EXCH And .JctType <> JunctionTypeEnum.jcttypePurge And .JctType <> JunctionTypeEnum.jcttypeSource And
+                .JctType <> JunctionTypeEnum.jcttypeSilencer And .JctType <> JunctionTypeEnum.jcttypeTurbo And
+                .JctType <> JunctionTypeEnum.jcttypePumpSubmerged _
             And Not (ReliefValveType(JctIndex) = JunctionReliefValveType.jctPilotActuatedReliefValve And
                     .GetJctState = jctstatusEnum.jctstatusOpen) And Not (ReliefValveType(JctIndex) = JunctionReliefValveType.jctDirectActingReliefValve And
                     .GetJctState = jctstatusEnum.jctstatusOpen) And
@@ -69,7 +69,7 @@ Partial Module SolveMod
 
             ' Each pipe contributes its stored end DP by sign, DP_Out for a positive signed index
             ' and DP_In for a negative one, and the two are summed.
-            ElseIf .JctType = JctTypeEnum.jcttypeCV_1Pipe And JctObj(JctIndex).NumberOfPipes = 2 Then
+            ElseIf .JctType = JunctionTypeEnum.jcttypeCV_1Pipe And JctObj(JctIndex).NumberOfPipes = 2 Then
                 If .PipeIndexSigned(1) > 0 Then
                     PipeIndexUp = .PipeIndex(1)
                     DP = DP_Out(PipeIndexUp)
@@ -86,7 +86,7 @@ Partial Module SolveMod
                 End If
             ' A spray with no equation of its own takes the upstream pipe end pressure minus
             ' P_Exit. A non-choked spray with RSpray ≤ 0 returns code 3 instead.
-            ElseIf .JctType = JctTypeEnum.jcttypeSpray AndAlso
+            ElseIf .JctType = JunctionTypeEnum.SPRAY AndAlso
                 .JctEqnNumber = 0 AndAlso SprayJctIsOpen(JctIndex, True) Then
                 PipeIndexDown = .GetFirstOpenUpstreamPipeIndex(False)
                 PIndexDown = FindPipeEndpoint(PipeIndexDown, JctIndex)
@@ -99,7 +99,7 @@ Partial Module SolveMod
                 Else
                     DP = PipeObj(PipeIndexDown).OutputPressureStag(PIndexDown) - P_Exit(JctIndex)
                 End If
-            ElseIf .JctType = JctTypeEnum.jcttypeSpray AndAlso SprayJctIsOpen(JctIndex, True) Then
+            ElseIf .JctType = JunctionTypeEnum.SPRAY AndAlso SprayJctIsOpen(JctIndex, True) Then
 
                 ErrorMessageDefined = False  'Use variable error messages
                 ErrorCode = 3
@@ -107,7 +107,7 @@ Partial Module SolveMod
 
             ' A multi-pipe spray with no special condition that is not closed returns code 3.
             ' Other multi-pipe sprays fall through with DP left at 0.
-            ElseIf .JctType = JctTypeEnum.jcttypeSpray And .NumberOfPipes > 1 Then
+            ElseIf .JctType = JunctionTypeEnum.SPRAY And .NumberOfPipes > 1 Then
 
                 If .SpecialConditionSolver = SpecialJctConditionEnum.specialjctcondNone And
                     String.IsNullOrEmpty(JctObj(JctIndex).JctClosedBy) Then
@@ -119,9 +119,9 @@ Partial Module SolveMod
                     And .NumberOfPipes = 1 Then
                 DP = JctObj(JctIndex).OutputPressureStag - P_Exit(JctIndex)
             ElseIf Not IsSubmergedPump(JctIndex) Then
-                If (.JctType = JctTypeEnum.jcttypeBC Or .JctType = JctTypeEnum.jcttypeBC_Flow Or .JctType = JctTypeEnum.jcttypeCV_2Pipes Or
-                    .JctType = JctTypeEnum.jcttypeMixer Or .JctType = JctTypeEnum.jcttypeReliefValve Or .JctType = JctTypeEnum.jcttypePurge Or
-                    .JctType = JctTypeEnum.jcttypeSwitch Or .JctType = JctTypeEnum.jcttypePumpSubmerged) And .NumberOfPipes = 1 Then
+                If (.JctType = JunctionTypeEnum.jcttypeBC Or .JctType = JunctionTypeEnum.jcttypeBC_Flow Or .JctType = JunctionTypeEnum.jcttypeCV_2Pipes Or
+                    .JctType = JunctionTypeEnum.jcttypeMixer Or .JctType = JunctionTypeEnum.RELIEF_VALVE Or .JctType = JunctionTypeEnum.jcttypePurge Or
+                    .JctType = JunctionTypeEnum.jcttypeSwitch Or .JctType = JunctionTypeEnum.jcttypePumpSubmerged) And .NumberOfPipes = 1 Then
 
                     ' A single-pipe end takes the DP already stored for that pipe end. A zero
                     ' signed index leaves DP at 0.
@@ -133,9 +133,9 @@ Partial Module SolveMod
                         DP = DP_In(PipeIndexUp)
                     End If
 
-                ElseIf (.JctType = JctTypeEnum.jcttypeCV_1Pipe And .NumberOfPipes > 2) Or
-                   ((.JctType = JctTypeEnum.jcttypeBC Or .JctType = JctTypeEnum.jcttypeBC_Flow Or .JctType = JctTypeEnum.jcttypeCV_2Pipes Or
-                    .JctType = JctTypeEnum.jcttypePurge) And .NumberOfPipes > 1) Then
+                ElseIf (.JctType = JunctionTypeEnum.jcttypeCV_1Pipe And .NumberOfPipes > 2) Or
+                   ((.JctType = JunctionTypeEnum.jcttypeBC Or .JctType = JunctionTypeEnum.jcttypeBC_Flow Or .JctType = JunctionTypeEnum.jcttypeCV_2Pipes Or
+                    .JctType = JunctionTypeEnum.jcttypePurge) And .NumberOfPipes > 1) Then
 
                     ' Several pipes give no single DP. It is 0 only when AllZeroK holds, otherwise
                     ' code 2 is returned.
@@ -146,7 +146,7 @@ Partial Module SolveMod
                     Else
                         DP = 0
                     End If
-                ElseIf .JctType = JctTypeEnum.jcttypeTee Then
+                ElseIf .JctType = JunctionTypeEnum.TEE_AND_WYE Then
                     If .JTeeWye.LossType = JunctionTeeKFactorPossibilities.jcttkfRestrictionFlowDirection Then
                         DP = 0   'Don't do anything for splits
                     ElseIf Not AllZeroK(JctIndex, -1, False) Then
@@ -156,12 +156,12 @@ Partial Module SolveMod
                     Else
                         DP = 0  'Don't do anything for splits
                     End If
-                ElseIf .JctType = JctTypeEnum.jcttypeTurbo Then
+                ElseIf .JctType = JunctionTypeEnum.jcttypeTurbo Then
                     ErrorCode = 2
                     ErrorMessageDefined = False  'Use variable error messages
                     DP = GetSpecialOutputFlags(ErrorCode, ErrorMessageDefined)
-                ElseIf .JctType = JctTypeEnum.jcttypeHeatExchanger Or .JctType = JctTypeEnum.jcttypePurge Or
-                .JctType = JctTypeEnum.jcttypeSource Or .JctType = JctTypeEnum.jcttypeSilencer Or .JctType = JctTypeEnum.jcttypePumpSubmerged Then
+                ElseIf .JctType = JunctionTypeEnum.HEAT_EXCH Or .JctType = JunctionTypeEnum.jcttypePurge Or
+                .JctType = JunctionTypeEnum.jcttypeSource Or .JctType = JunctionTypeEnum.jcttypeSilencer Or .JctType = JunctionTypeEnum.jcttypePumpSubmerged Then
                     DP = 0  'Don't do anything for sources
                 Else
                     'Need to put in an equation for the DP for the jct type
@@ -187,7 +187,7 @@ Partial Module SolveMod
         Dim PipeIndexUS As Integer
         Dim PIndexUS As Integer
 
-        If JctObj(JctIndex).JctType <> JctTypeEnum.jcttypeReliefValve Then Return 0
+        If JctObj(JctIndex).JctType <> JunctionTypeEnum.RELIEF_VALVE Then Return 0
 
         Select Case JctObj(JctIndex).JReliefValve.LossType
             Case ReliefValveLossType.Consult_Factory, ReliefValveLossType.Enter_Kv
@@ -251,7 +251,7 @@ Partial Module SolveMod
     ''' </summary>
     Friend Function ReliefValveType(ByVal JctIndex As Integer) As Integer
 
-        If JctObj(JctIndex).JctType = JctTypeEnum.jcttypeReliefValve Then
+        If JctObj(JctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE Then
             With JctObj(JctIndex).JReliefValve
                 Return .ValveType
             End With

@@ -162,12 +162,12 @@ Partial Module SolveMod
         End If
 
         Select Case JctObj(JctIndex).JctType
-            Case JctTypeEnum.jctBranch, JctTypeEnum.jctTank, JctTypeEnum.jctSection, JctTypeEnum.jctAccumulator, JctTypeEnum.jctSpray, JctTypeEnum.jctBleedValve
+            Case JunctionTypeEnum.BRANCH, JunctionTypeEnum.TANK, JunctionTypeEnum.jctSection, JunctionTypeEnum.jctAccumulator, JunctionTypeEnum.SPRAY, JunctionTypeEnum.jctBleedValve
                 If AllZeroK(JctIndex, -1, False) = True Then
                     g2Kfac = 0
                     ' Only a spray junction with an equation number gets a nonzero K when all its
                     ' K values are zero.
-                    If JctObj(JctIndex).JctType = JctTypeEnum.jctSpray And JctObj(JctIndex).JctEqnNumber <> 0 Then
+                    If JctObj(JctIndex).JctType = JunctionTypeEnum.SPRAY And JctObj(JctIndex).JctEqnNumber <> 0 Then
                         If PipeIndex > 0 Then
                             ' Spray resistance converted to a K. It scales with density and with
                             ' the square of the reduced flow area.
@@ -177,7 +177,7 @@ Partial Module SolveMod
                         End If
                     End If
                     FinalKFactor = g2Kfac
-                ElseIf JctObj(JctIndex).JctType = JctTypeEnum.jctSpray And JctObj(JctIndex).NumOpenLegsAtJct = 1 And g2Kfac <= 0 Then
+                ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.SPRAY And JctObj(JctIndex).NumOpenLegsAtJct = 1 And g2Kfac <= 0 Then
                     'This occurs when a spray junction is at the end of a branch
                     If PipeIndex Then
                         i = PipeIndex
@@ -216,10 +216,10 @@ Partial Module SolveMod
                     End If
                     FinalKFactor = g2Kfac
                 End If
-            Case JctTypeEnum.jctCtrlValve
+            Case JunctionTypeEnum.CONTROL_VALVE
                 g2Kfac = GetCtrlVlvKValue(JctIndex, ForceNewtonian)
                 FinalKFactor = g2Kfac
-            Case JctTypeEnum.jctReliefValve
+            Case JunctionTypeEnum.RELIEF_VALVE
                 Dim dP As Double
                 dP = GetReliefValveDP(JctIndex, False)
                 Select Case ReliefValveType(JctIndex)
@@ -249,13 +249,13 @@ Partial Module SolveMod
                 ' Applies to every relief valve type reaching this point, including any type not
                 ' listed above.
                 FinalKFactor = g2Kfac
-            Case JctTypeEnum.jctTeeWye
+            Case JunctionTypeEnum.TEE_AND_WYE
                 If AllZeroK(JctIndex, -1, False) = True And JctObj(JctIndex).JTeeWye.LossType = 2 Then
                     FinalKFactor = 0
                 Else
                     FinalKFactor = GetSpecialOutputFlags(2, False)
                 End If
-            Case JctTypeEnum.jctFlowMeas
+            Case JunctionTypeEnum.jctFlowMeas
                 FinalKFactor = GetSpecialOutputFlags(2, False)
             Case Else
                 ' Other junction types return the pipe-based sum, which can be -1.
@@ -342,11 +342,11 @@ Partial Module SolveMod
         'This function computes the K factor given an equivalent length in solvers units.
         Dim Kfac As Double
 
-        If JctObj(JctIndex).JctType = JctTypeEnum.jctValve Then
+        If JctObj(JctIndex).JctType = JunctionTypeEnum.VALVE Then
             ' K = f*L/D. Example: f = 0.02, equivalent length 10 ft, ID 0.5 ft gives K = 0.4.
             ' Junction types other than valve or elbow return 0.
             Kfac = f_factor(PipeIndex, mdot, -1, False, -1, True, -1) * JctObj(JctIndex).JValve.EquivLengthSolver / PipeObj(PipeIndex).IDFeet(diaChangeEnum.diaSolverReduced)
-        ElseIf JctObj(JctIndex).JctType = JctTypeEnum.jctElbow Then
+        ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.ELBOW Then
             Kfac = f_factor(PipeIndex, mdot, -1, False, -1, True, -1) * JctObj(JctIndex).JElbow.EquivLengthSolver / PipeObj(PipeIndex).IDFeet(diaChangeEnum.diaSolverReduced)
         End If
 
@@ -470,9 +470,9 @@ Partial Module SolveMod
             ' overwrites the end-1 value.
             JctNum = SolverLegObj(Leg).JctIndexAtEndPoint(Jnct) 'SF7 sent 1 and 2 here but looping 1 and 2 gives twice the flow rate for a Q jct at end of leg 20-300-21 - 03-Sept-2002
             Select Case JctObj(JctNum).JctType
-                Case JctTypeEnum.jctCheckValve
+                Case JunctionTypeEnum.CHECK_VALVE
                     If JctObj(JctNum).GetJctState() = jctstatusEnum.jctstatusClosed Then Mdot = 0 : KnownFlowFound = True
-                Case JctTypeEnum.jctFlowRateQ
+                Case JunctionTypeEnum.jctFlowRateQ
                     If Jnct = 1 Then
                         ' The sign convention depends on which end the junction sits at. At end 1
                         ' FlowJct is taken as is; at end 2 it is negated.
@@ -481,10 +481,10 @@ Partial Module SolveMod
                         Mdot = -JctObj(JctNum).FlowJct
                     End If
                     KnownFlowFound = True
-                Case JctTypeEnum.jctAccumulator
+                Case JunctionTypeEnum.jctAccumulator
                     Mdot = 0
                     KnownFlowFound = True
-                Case JctTypeEnum.jctPump
+                Case JunctionTypeEnum.PUMP
                     'SF7 shows Q = 0 for a closed pump
                     If JctObj(JctNum).GetJctState() = jctstatusEnum.jctstatusClosed And JctObj(JctNum).JPump.IntegralCheckValve Then
                         Mdot = 0
@@ -537,7 +537,7 @@ Partial Module SolveMod
                             End If
                         End With
                     End If
-                Case JctTypeEnum.jctCtrlValve
+                Case JunctionTypeEnum.CONTROL_VALVE
                     If JctIsFCV(JctNum) = True Then
                         If JctObj(JctNum).JControlValve.ControlType = modSolverData.ControlVlvEnum.ctrlvlvFlowQ Then
                             ' Flow control ctrl valve
@@ -575,12 +575,12 @@ Partial Module SolveMod
                         End If
                         KnownFlowFound = True
                     End If
-                Case JctTypeEnum.jctSpray  'SF7 shows Q = 0 for a closed spray
+                Case JunctionTypeEnum.SPRAY  'SF7 shows Q = 0 for a closed spray
                     If Not SprayJctIsOpen(JctNum, False) And JctObj(JctNum).JctEqnNumber = 0 Then
                         Mdot = 0
                         KnownFlowFound = True
                     End If
-                Case JctTypeEnum.jctReliefValve  'SF7 shows Q = 0 for a closed relief valve
+                Case JunctionTypeEnum.RELIEF_VALVE  'SF7 shows Q = 0 for a closed relief valve
                     Select Case JctObj(JctNum).JReliefValve.ValveType
                         Case ReliefValveTypeEnum.rlfvlvtypeConnection, ReliefValveTypeEnum.rlfvlvtypeDischargeAtmosphere
                             If JctObj(JctNum).GetJctState() = jctstatusEnum.jctstatusClosed Then
@@ -613,7 +613,7 @@ Partial Module SolveMod
 
         With JctObj(JctIndex)
             Select Case .JctType
-                Case JctTypeEnum.jctBranch
+                Case JunctionTypeEnum.BRANCH
                     ' Three or more pipes on a Q branch counts as a branch even without boundary
                     ' flow.
                     If .NumberOfPipes >= 3 Then
@@ -623,7 +623,7 @@ Partial Module SolveMod
                     ElseIf .JBranch.IsThereBoundaryFlow Then
                         ReturnValue = True
                     End If
-                Case JctTypeEnum.jctTank
+                Case JunctionTypeEnum.TANK
                     ' A reference-pressure tank is never a branch, whatever its pipe count.
                     If .NumberOfPipes >= 3 And Not .JTank.IsReferencePressure Then
                         ReturnValue = True

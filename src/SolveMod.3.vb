@@ -159,7 +159,7 @@ Partial Module SolveMod
 
 
         If Index = -1 Then
-            PipeIndex = MSPipeOutput.PipeIndex(OutputRow)
+            PipeIndex = MSPipeOutput.ObjIndex(OutputRow)
             TransFileIndex = MSOutputTransFileIndex(MSPipeOutput.MSOutScenIndex(OutputRow))
             ' The tag lookup runs only when the row's scenario has its own file, transient data is
             ' requested and MultiScenDisplay is 0. Otherwise PipeIndex stays the model index from
@@ -266,7 +266,7 @@ Partial Module SolveMod
         Dim TransFileIndex As Integer
 
         If Index = -1 Then
-            PipeIndex = MSPipeOutput.PipeIndex(OutputRow)
+            PipeIndex = MSPipeOutput.ObjIndex(OutputRow)
             TransFileIndex = MSOutputTransFileIndex(MSPipeOutput.MSOutScenIndex(OutputRow))
             If TransFileIndex > 0 And GetDataFromTransientFile And OutputData.MultiScenDisplay = 0 Then PipeIndex = GetTransFileIndexFromTag(TransFileIndex, _
                                        GlobalDeclarations. _
@@ -355,7 +355,7 @@ Partial Module SolveMod
 
         If Index = -1 Then
 
-            PipeIndex = MSOptPipeOutput.PipeIndex(OutputRow)
+            PipeIndex = MSOptPipeOutput.ObjIndex(OutputRow)
             OptPipeIndex = MSOptPipeOutput.ObjTypeIndex(OutputRow)
             TransFileIndex = MSOutputTransFileIndex(MSOptPipeOutput.MSOutScenIndex(OutputRow))
             ' This row has no opt-pipe object index. Outputs from SizeIndex through MaxVelocity

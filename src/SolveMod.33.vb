@@ -70,7 +70,7 @@ Partial Module SolveMod
         Dim RoughValue As Double
         Dim VTemp As Double
         Dim LengTemp As Double
-        Dim TempRoughType As ComponentData.RoughnessType
+        Dim TempRoughType As MatLibArrow11.MatLib.RoughnessType
         Dim TempDbl As Double
         Dim RowLast As Integer
         Dim PipeRow As Integer

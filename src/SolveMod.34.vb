@@ -1938,17 +1938,17 @@ Partial Module SolveMod
                         ' value other than 0 or 1 leaves the slot unchanged.
                         Select Case ComponentData.SystemData.VariableProperties
                             Case 1 ' variable
-                                If PipeObj(k).ViscosityData.viscosity_type = 4 Then '  power law
+                                If PipeObj(k).ViscosityData.chb = 4 Then '  Bingham plastic
                                     TempArray(i) = HedstromNumber(k)
-                                ElseIf PipeObj(k).ViscosityData.viscosity_type = 8 Then ' HB
+                                ElseIf PipeObj(k).ViscosityData.chb = 8 Then ' HB
                                     TempArray(i) = HedstromNumberHB(k)
                                 Else
                                     TempArray(i) = GetSpecialOutputFlags(3)
                                 End If
                             Case 0 ' constant
-                                If ComponentData.SystemData.ViscosityData.viscosity_type = 4 Then
+                                If ComponentData.SystemData.ViscosityData.chb = 4 Then
                                     TempArray(i) = HedstromNumber(k)
-                                ElseIf ComponentData.SystemData.ViscosityData.viscosity_type = 8 Then
+                                ElseIf ComponentData.SystemData.ViscosityData.chb = 8 Then
                                     TempArray(i) = HedstromNumberHB(k)
                                 Else
                                     TempArray(i) = GetSpecialOutputFlags(3)

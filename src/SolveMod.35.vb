@@ -20,6 +20,41 @@ Partial Module SolveMod
     Return TempNumberOfPureFluids
   End Function
 
+  ''' <summary>
+  ''' Chempak property PropWanted at pressure P (psia) and at the temperature where property
+  ''' PropKnown equals KnownValue. Concentrations must be set before the call. The temperature
+  ''' (Rankine) is found by bisection between 1 R and 2340 R, the Chempak single-phase ceiling;
+  ''' PropKnown rises with temperature (enthalpy, entropy), except density, which falls.
+  ''' Temperature and pressure are returned directly, since Chempak types 0 and 1 are saturation
+  ''' values.
+  ''' </summary>
+  Friend Function ChempakPropertyFromP_Any(ByVal PropWanted As Integer, ByVal PropKnown As Integer, ByVal P As Double, ByVal KnownValue As Double) As Double
+    Dim ErrorFlag As Integer
+    Dim TLow As Double = 1.0#
+    Dim THigh As Double = 2340.0#
+    Dim T As Double
+    Dim Rises As Boolean = (PropKnown <> ChempakConstants.CP_DENSITY)
+
+    For Iter As Integer = 1 To 100
+      T = 0.5 * (TLow + THigh)
+      Dim Diff As Double = Chempak.AFTGetChempakPropertyPT(PropKnown, P, T, 0, ErrorFlag) - KnownValue
+      If Diff = 0.0# Or (THigh - TLow) < 0.000001 * T Then Exit For
+      If (Diff > 0.0#) = Rises Then
+        THigh = T
+      Else
+        TLow = T
+      End If
+    Next
+
+    Select Case PropWanted
+      Case ChempakConstants.CP_TEMPERATURE
+        Return T
+      Case ChempakConstants.CP_PRESSURE
+        Return P
+    End Select
+    Return Chempak.AFTGetChempakPropertyPT(PropWanted, P, T, 0, ErrorFlag)
+  End Function
+
   Private Function SubmergenceMin(ByRef MassFlowRate As Single, ByRef Density As Single, ByRef PipeID As Single) As Single
     Dim RetVal As Single
     Return RetVal

@@ -679,7 +679,7 @@ Partial Module SolveMod
 
         If BatchFlagPrintOutput Then
             Call SetBasicPrinterProperties() 'Set the printer to be the printer in the Report Setup.
-            My.Forms.Print_Form.PrimaryWindow = My.Forms.Print_Form.ComponentID
+            My.Forms.Print_Form.PrimaryWindow = GlobalDeclarations.PrimaryWindowEnum.OUTPUT_WINDOW
             Call PrintReport()
         End If
 
@@ -703,7 +703,7 @@ Partial Module SolveMod
                 'Updated version below determines folder from ProjectPathName, Not OutputFilePathName
                 OutputFilePathName = ComponentData.ScenarioMgr.ActiveScenario.ScenarioOutputFileName & "." & OutFileExt
                 OutputFilePathName = strDir & "\" & OutputFilePathName
-                Call SaveOutputFile(OutputFilePathName, My.Forms.Print_Form.ComponentID)
+                Call SaveOutputFile(OutputFilePathName, GlobalDeclarations.PrimaryWindowEnum.OUTPUT_WINDOW)
             End If
             ' On a missing scenario output name, or a failed save when errors are being trapped, a
             ' default name is made. That name is written back to the scenario so later saves reuse
@@ -713,7 +713,7 @@ Partial Module SolveMod
                 ComponentData.ScenarioMgr.ActiveScenario.ScenarioOutputFileName = CommonStrings.FileNameWithoutExtension(OutputFilePathName)
                 OutputFileName = ComponentData.ScenarioMgr.ActiveScenario.ScenarioOutputFileName
                 OutputFilePathName = strDir & "\" & OutputFilePathName
-                Call SaveOutputFile(OutputFilePathName, My.Forms.Print_Form.ComponentID)
+                Call SaveOutputFile(OutputFilePathName, GlobalDeclarations.PrimaryWindowEnum.OUTPUT_WINDOW)
             End If
         End If
 
@@ -811,7 +811,7 @@ Partial Module SolveMod
 
         If ComponentData.OutputData.OutputToPrinter = AFTOutput.AFT_YES Then
             Call SetBasicPrinterProperties() 'Set the printer to be the printer in the Report Setup.
-            My.Forms.Print_Form.PrimaryWindow = My.Forms.Print_Form.ComponentID
+            My.Forms.Print_Form.PrimaryWindow = GlobalDeclarations.PrimaryWindowEnum.OUTPUT_WINDOW
             Call PrintReport()
         End If
 
@@ -820,7 +820,7 @@ Partial Module SolveMod
             If String.IsNullOrEmpty(OutputFilePathName) Then
                 OutputFilePathName = CreateDefaultOutfileName("dat")
             End If
-            Call SaveOutputFile(OutputFilePathName, My.Forms.Print_Form.ComponentID)
+            Call SaveOutputFile(OutputFilePathName, GlobalDeclarations.PrimaryWindowEnum.OUTPUT_WINDOW)
         End If
 
 

@@ -124,7 +124,7 @@ Partial Module SolveMod
                 'determine which pipe index is associated with IDXLEG
 
 
-                If JctObj(I).JctType = JctTypeEnum.jcttypeCONTROL_VALVE Then
+                If JctObj(I).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                     With JctObj(I)
 
                         If JctIsPRV(I) And (WeakestControlValveIdx = I Or WeakestControlValveIdx = 0) Then
@@ -518,7 +518,7 @@ Partial Module SolveMod
 
                     End With
 
-                ElseIf JctObj(I).JctType = JctTypeEnum.jcttypeRELIEF_VALVE And RunSolverFlag <> runsolverEnum.RunSolverTransient And WeakestControlValveIdx = 0 Then
+                ElseIf JctObj(I).JctType = JunctionTypeEnum.RELIEF_VALVE And RunSolverFlag <> runsolverEnum.RunSolverTransient And WeakestControlValveIdx = 0 Then
                     'Relief valve may change state during transient
                     ' 060509 quick fix for PRV balancing
                     Dim ReliefValve As ReliefValve
@@ -729,7 +729,7 @@ Partial Module SolveMod
                             End If
                     End Select
                     ReliefValve = Nothing
-                ElseIf JctObj(I).JctType = JctTypeEnum.jcttypeCHECK_VALVE And RunSolverFlag <> runsolverEnum.RunSolverTransient And WeakestControlValveIdx = 0 Then
+                ElseIf JctObj(I).JctType = JunctionTypeEnum.CHECK_VALVE And RunSolverFlag <> runsolverEnum.RunSolverTransient And WeakestControlValveIdx = 0 Then
                     ' 060509 quick fix for PRV balancing
                     Dim CheckValve As CheckValve
                     CheckValve = JctObj(I).JCheckValve
@@ -761,7 +761,7 @@ Partial Module SolveMod
                         InleggageJctIndex(InleggageIndex) = I
                     End If
                     CheckValve = Nothing
-                ElseIf JctObj(I).JctType = JctTypeEnum.jcttypeSPRAY And WeakestControlValveIdx = 0 Then
+                ElseIf JctObj(I).JctType = JunctionTypeEnum.SPRAY And WeakestControlValveIdx = 0 Then
                     ' Sprays, unlike relief and check valves, are also checked during a transient
                     ' run.
                     Dim Spray As Spray
@@ -784,7 +784,7 @@ Partial Module SolveMod
                     End If
                     Spray = Nothing
 
-                ElseIf JctObj(I).JctType = JctTypeEnum.jcttypePUMP And WeakestControlValveIdx = 0 Then
+                ElseIf JctObj(I).JctType = JunctionTypeEnum.PUMP And WeakestControlValveIdx = 0 Then
                     '980104 NEW - CHECK BACKFLOW THROUGH CONTROL PUMP AND CLOSE LINK
                     '991012 pump state change
                     Dim Pump As Pump

@@ -101,7 +101,7 @@ Partial Module SolveMod
 					MSOutputTransFile(MSOutputNumScenarios + 1) = New TransientOutputFile
 					MultiScenError = MultiScenErrorEnum.multiscenerrorNone
 					Call MSOutputTransFile(MSOutputNumScenarios + 1).OpenFile(MSMode, ScenarioMgr.CurrentNumber, False, False)
-					If MSOutputTransFile(MSOutputNumScenarios + 1).FileIsOpen() Then
+					If MSOutputTransFile(MSOutputNumScenarios + 1).FileIsOpen Then
 						If MSMode = False Then
 							' A transient file is accepted only if its step count, frequency,
 							' start time and step size match the current transient control. Steady
@@ -170,7 +170,7 @@ Partial Module SolveMod
 						Else
 							MSOutputTransFile(MSOutputNumScenarios + 1) = New TransientOutputFile
 							Call MSOutputTransFile(MSOutputNumScenarios + 1).OpenFile(MSMode, ScenarioMgr.MSOutputScenarioIndex(ScenInd), False, False)
-							If MSOutputTransFile(MSOutputNumScenarios + 1).FileIsOpen() Then
+							If MSOutputTransFile(MSOutputNumScenarios + 1).FileIsOpen Then
 								If MSMode = False Then
 									MultiScenError = MSOutputTransFile(MSOutputNumScenarios + 1).CheckMultiScenFile(NumTotalSteps, Frequency, StartTime, TimeStepSecs)
 								End If

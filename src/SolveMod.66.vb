@@ -436,7 +436,7 @@ ErrorHandler:
     Private Sub UpdateWarningTabIcon()
         Select Case FORMOutput.WarningLevel
             Case 5
-                FORMOutput.TAB_Warnings.Image = My.Resources.renvevia16_warning_blueCircle
+                FORMOutput.TAB_Warnings.Image = My.Resources.aft16_warning_blueCircle
             Case 4
                 ' Only this icon is rescaled to 16 x 16, and a new Bitmap is made on each call.
                 Dim pic = My.Resources.aft16_warning_blueTriangle

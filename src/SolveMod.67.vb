@@ -186,19 +186,19 @@ Partial Module SolveMod
             For i = 1 To MaxJctIndex
                 ' VB Or and And evaluate every operand, so ReliefValveType(i) is read for every
                 ' junction. That array must therefore cover all indices up to MaxJctIndex.
-                If JctObj(i).JctType = JctTypeEnum.JctTypeRoe Or _
-                    JctObj(i).JctType = JctTypeEnum.JctTypeDeadEnd Or _
-                    JctObj(i).JctType = JctTypeEnum.JctTypeDemand Or _
-                    (JctObj(i).JctType = JctTypeEnum.JctTypeCavity And JctObj(i).NumberOfPipes = 1) Or _
-                    (JctObj(i).JctType = JctTypeEnum.JctTypeFlowControl And JctObj(i).NumberOfPipes = 1) Or _
-                    JctObj(i).JctType = JctTypeEnum.JctTypeCentrifugalPump Or _
-                    JctObj(i).JctType = JctTypeEnum.JctTypeControlValve Or _
-                    JctObj(i).JctType = JctTypeEnum.JctTypePressureBreaker Or _
-                    (JctObj(i).JctType = JctTypeEnum.JctTypeReliefValve And JctObj(i).NumberOfPipes = 1) Or _
-                    (JctObj(i).JctType = JctTypeEnum.JctTypeReliefValve And ReliefValveType(i) = PrimitiveValveTypeEnum.ValveTypeVacuumBreaker) Or _
-                    JctObj(i).JctType = JctTypeEnum.JctTypeBackPressureValve Or _
-                    (JctObj(i).JctType = JctTypeEnum.JctTypeHydrant And JctObj(i).NumberOfPipes = 1) Or _
-                    (JctObj(i).JctType = JctTypeEnum.JctTypeUserDefined And JctObj(i).NumberOfPipes = 1) Then
+                If JctObj(i).JctType = JunctionTypeEnum.JctTypeRoe Or _
+                    JctObj(i).JctType = JunctionTypeEnum.DEAD_END Or _
+                    JctObj(i).JctType = JunctionTypeEnum.JctTypeDemand Or _
+                    (JctObj(i).JctType = JunctionTypeEnum.JctTypeCavity And JctObj(i).NumberOfPipes = 1) Or _
+                    (JctObj(i).JctType = JunctionTypeEnum.JctTypeFlowControl And JctObj(i).NumberOfPipes = 1) Or _
+                    JctObj(i).JctType = JunctionTypeEnum.PUMP Or _
+                    JctObj(i).JctType = JunctionTypeEnum.CONTROL_VALVE Or _
+                    JctObj(i).JctType = JunctionTypeEnum.JctTypePressureBreaker Or _
+                    (JctObj(i).JctType = JunctionTypeEnum.RELIEF_VALVE And JctObj(i).NumberOfPipes = 1) Or _
+                    (JctObj(i).JctType = JunctionTypeEnum.RELIEF_VALVE And ReliefValveType(i) = PrimitiveValveTypeEnum.ValveTypeVacuumBreaker) Or _
+                    JctObj(i).JctType = JunctionTypeEnum.JctTypeBackPressureValve Or _
+                    (JctObj(i).JctType = JunctionTypeEnum.JctTypeHydrant And JctObj(i).NumberOfPipes = 1) Or _
+                    (JctObj(i).JctType = JunctionTypeEnum.JctTypeUserDefined And JctObj(i).NumberOfPipes = 1) Then
                     'Don't print the flow balance if there aren't possibilities
                     'for a mismatch to occur.  This is the case for roe junctions,
                     'dead ends, cavity junctions, some flow control junctions,
@@ -218,7 +218,7 @@ Partial Module SolveMod
                     FlowValue = JctTransFlow(i, tstep)
 
                 End If
-                If JctObj(i).JctType = JctTypeEnum.JctTypeBoundary Then
+                If JctObj(i).JctType = JunctionTypeEnum.JctTypeBoundary Then
                     ' For boundaries with flow units, the specified boundary flow is subtracted.
                     ' Only the difference between solved and specified flow counts as imbalance.
                     If CommonStrings.UnitsExist(JctObj(i).JBranch.BoundaryFlowUnits) Then 'Just solve for a pressure flow condition within the flow imbalance routines with no concern of a TT or BT boundary

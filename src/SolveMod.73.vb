@@ -316,7 +316,7 @@ Partial Module SolveMod
                     ' built values follow after a tab.
                     Dim AddItemText As String = GetRowTextWithSpclCondSymbol(objtypesEnum.objtypeValveSummary, Row, MSDisplayed, TimeStep) &
                                                 vbTab & TextBuilder(Row).ToString()
-                    NextRow = .AddItem(AddItemText)
+                    .AddItem(AddItemText)
                     .InitCellDataStructForRow(Row)
                 Else
                     .Row = Row

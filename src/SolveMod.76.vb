@@ -499,7 +499,7 @@ Partial Module SolveMod
                                         ' to.
                                         .DiscreteSizeList(j).UniquePipeIndex = UniquePipeIndex
                                         For AddLos = 1 To .NumAddLosses
-                                            AddLossIndex = ComponentData.UniquePipeSet.UniquePipeObj(UniquePipeIndex).AddNewAddLossID(.AddLossID(AddLos))
+                                            AddLossIndex = ComponentData.UniquePipeSet.UniquePipe(UniquePipeIndex).AddNewAddLossID(.AddLossID(AddLos))
                                         Next
 
                                     Next
@@ -521,7 +521,7 @@ Partial Module SolveMod
 
                             'Assure that ALL the add losses for this pipe are included in the unique pipe
                             For AddLos = 1 To .AddLossObj.NumAddLosses
-                                AddLossIndex = ComponentData.UniquePipeSet.UniquePipeObj(UniquePipeIndex).AddNewAddLossID(.AddLossObj.LossID(AddLos))
+                                AddLossIndex = ComponentData.UniquePipeSet.UniquePipe(UniquePipeIndex).AddNewAddLossID(.AddLossObj.LossID(AddLos))
                             Next
 
                         End If
@@ -544,7 +544,7 @@ Partial Module SolveMod
 
                         'Assure that ALL the add losses for this pipe are included in the unique pipe
                         For AddLos = 1 To .AddLossObj.NumAddLosses
-                            AddLossIndex = ComponentData.UniquePipeSet.UniquePipeObj(UniquePipeIndex).AddNewAddLossID(.AddLossObj.LossID(AddLos))
+                            AddLossIndex = ComponentData.UniquePipeSet.UniquePipe(UniquePipeIndex).AddNewAddLossID(.AddLossObj.LossID(AddLos))
                         Next
 
                     End If

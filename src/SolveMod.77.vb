@@ -237,7 +237,7 @@ Partial Module SolveMod
                         Select Case .LossType
 
                             Case 1 'Kinetic Energy base Loss
-                                JctConstant(JI, 0) = CSng((.Item(diaInput) / JctObj(JI).BaseAreaRatio ^ 2) * .LossMultiplierValue)
+                                JctConstant(JI, 0) = CSng((.LossValue(diaInput) / JctObj(JI).BaseAreaRatio ^ 2) * .LossMultiplierValue)
 
                             Case 2, 3 'User Defined Equation, or Head Rise vs. Flow HR = a + bQ + cQ^2 + dQ^3 + eQ^4 ....
                                 '                                                                Flow Resist.    PDrop = a + bQ + cQ^2 + dQ^3 + eQ^4 ....
@@ -263,7 +263,7 @@ Partial Module SolveMod
                         Select Case .LossType
                             Case 1 ' Constant Loss Coefficient
 
-                                JctConstant(JI, 0) = CSng((.Item(diaInput) / JctObj(JI).BaseAreaRatio ^ 2) * .LossMultiplierValue)
+                                JctConstant(JI, 0) = CSng((.LossValue(diaInput) / JctObj(JI).BaseAreaRatio ^ 2) * .LossMultiplierValue)
 
                             Case 2, 3 'Curve Fit
                                 If SetAll And (Not .CurveFitType = 2) Then

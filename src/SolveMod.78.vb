@@ -763,7 +763,7 @@ Partial Module SolveMod
         ' StatusChanged is local to this call, so flags never carry over from an earlier step.
         If CvChanged Then ' apply the design factor to the spray junctions whose state has changed
             For JctIndex = 1 To GlobalDeclarations.MaxJctIndex
-                If JctObj(JctIndex).JctType = jcttypeEnum.JctSpray And StatusChanged(JctIndex) Then
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.SPRAY And StatusChanged(JctIndex) Then
                     With JctObj(JctIndex).JSpray
                         If JctObj(JctIndex).JctEqnNumber <> 0 Then
                             ' Only positive RSpray is scaled, so a closed spray's -1 is kept. For

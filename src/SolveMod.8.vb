@@ -47,7 +47,7 @@ Partial Module SolveMod
 
             Case 103, 104 'Valve flow coefficent
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctValve Then
+                    If JctObj(i).JctType = JunctionTypeEnum.VALVE Then
                         PipeIndex(1) = i
                         ' Arrays here are used from index 1, and each call covers one junction, so
                         ' Properties(1) holds the result for PipeIndex(1).
@@ -58,7 +58,7 @@ Partial Module SolveMod
 
             Case 105 'Valve  current outlet vapor pressure
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctValve Then
+                    If JctObj(i).JctType = JunctionTypeEnum.VALVE Then
                         If VaporDataExists(JctObj(i).FluidIndex) Then
                             TempUnits = "feet2"
                             PipeIndex(1) = i
@@ -92,7 +92,7 @@ Partial Module SolveMod
 
             Case 108, 109 'Valve C*  coefficent
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctValve Then
+                    If JctObj(i).JctType = JunctionTypeEnum.VALVE Then
                         PipeIndex(1) = i
                         GetValveSumOutputVars(1, PipeIndex, Properties, ValvesumEnum.valvesumCStar, Units, 1, True, -1, UseOutputFile)
                         TempArray(i) = Properties(1)
@@ -102,7 +102,7 @@ Partial Module SolveMod
             Case 203, 204 'Centrifugal Pump Efficiency
 
                     For i = LoopStart To LoopEnd
-                        If JctObj(i).JctType = JcttypeEnum.jctPump Then
+                        If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                             If JctObj(i).JPump.PumpType = PumpTypeEnum.PumpTypeCurve Then
                                 PipeIndex(1) = i
                                 GetJctOutputVars(TempArray, JunctionOutputEnum.joutEff, Units, i, True, -1, UseOutputFile, 3, True)
@@ -118,7 +118,7 @@ Partial Module SolveMod
 
             Case 207 'NPSH Reqd
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctPump Then
+                    If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                         PipeIndex(1) = i
                         GetPumpSumOutputVars(1, PipeIndex, Properties, pumpsumOutputEnum.pumpsumNPSHR, Units, 1, False, True, -1, UseOutputFile)
                         TempArray(i) = Properties(1)
@@ -137,7 +137,7 @@ Partial Module SolveMod
 
             Case 208 'NPSH Avail and Reqd in ft
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctPump Then
+                    If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                         PipeIndex(1) = i
                         ' Both NPSH values are fetched in feet so their difference can go through
                         ' HToP and then be converted to the caller's Units.
@@ -165,7 +165,7 @@ Partial Module SolveMod
 
             Case 209 'NPSH Avail and Reqd %
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctPump Then
+                    If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                         PipeIndex(1) = i
                         GetPumpSumOutputVars(1, PipeIndex, Properties, pumpsumOutputEnum.pumpsumNPSHR, Units, 1, False, True, -1, UseOutputFile)
                         TempArray(i) = Properties(1)
@@ -187,7 +187,7 @@ Partial Module SolveMod
 
             Case 212, 213 'Overall Power % and Shaft Power
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctPump Then
+                    If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                         PipeIndex(1) = i
                         GetPumpSumOutputVars(1, PipeIndex, Properties, pumpsumOutputEnum.pumpsumOverallPower, Units, 1, False, True, -1, UseOutputFile)
                         TempArray(i) = Properties(1)
@@ -196,7 +196,7 @@ Partial Module SolveMod
 
             Case 218, 219 '% BEP
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctPump Then
+                    If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                         PipeIndex(1) = i
                         GetPumpSumOutputVars(1, PipeIndex, Properties, pumpsumOutputEnum.pumpsumPctBEP, Units, 1, False, True, -1, UseOutputFile)
                         TempArray(i) = Properties(1)
@@ -205,7 +205,7 @@ Partial Module SolveMod
 
             Case 222, 223 'Equivalent Single Speed
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctPump Then
+                    If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                         PipeIndex(1) = i
                         GetPumpSumOutputVars(1, PipeIndex, Properties, pumpsumOutputEnum.pumpsumSpeed, Units, 1, False, True, -1, UseOutputFile)
                         TempArray(i) = Properties(1)
@@ -235,7 +235,7 @@ Partial Module SolveMod
                 For i = LoopStart To LoopEnd
                     ' Junctions that do not match get -1.0E+10, not the default flag set at the
                     ' start.
-                    If JctObj(i).JctType = JcttypeEnum.jctRegXtic And JctObj(i).SpecialConditionSolver = ControlModeEnum.ctrlmodePRV Then
+                    If JctObj(i).JctType = JunctionTypeEnum.jctRegXtic And JctObj(i).SpecialConditionSolver = ControlModeEnum.ctrlmodePRV Then
                         GetJctOutputVars(TempArray, JunctionOutputEnum.joutSpecialCondition, Units, i, True, -1, UseOutputFile, 3, True)
                     Else
                         TempArray(i) = -1.0E+10
@@ -244,7 +244,7 @@ Partial Module SolveMod
 
             Case 303 'PCV Regulator State Condition
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctRegXtic And JctObj(i).SpecialConditionSolver = ControlModeEnum.ctrlmodePRV Then
+                    If JctObj(i).JctType = JunctionTypeEnum.jctRegXtic And JctObj(i).SpecialConditionSolver = ControlModeEnum.ctrlmodePRV Then
                         GetJctOutputVars(TempArray, JunctionOutputEnum.joutPSVPCVMethod, Units, i, True, -1, UseOutputFile, 3, True)
                     Else
                         TempArray(i) = -1.0E+10
@@ -253,7 +253,7 @@ Partial Module SolveMod
 
             Case 304, 305 'Q and V of NRV
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctNRV Then
+                    If JctObj(i).JctType = JunctionTypeEnum.CHECK_VALVE Then
                         GetJctOutputVars(TempArray, JunctionOutputEnum.joutNRVAmount, Units, i, True, -1, UseOutputFile, 3, True)
                         ' Only values above the threshold flag are negated; flagged values are
                         ' left unchanged.
@@ -267,7 +267,7 @@ Partial Module SolveMod
 
             Case 306, 307 'QNoExit and VNoExit of NSV
                 For i = LoopStart To LoopEnd
-                    If JctObj(i).JctType = JcttypeEnum.jctNRV Then
+                    If JctObj(i).JctType = JunctionTypeEnum.CHECK_VALVE Then
                         GetJctOutputVars(TempArray, JunctionOutputEnum.joutNRVNoExitAmount, Units, i, True, -1, UseOutputFile, 3, True)
                         If TempArray(i) > GetSpecialOutputFlags(0, True) Then
                             TempArray(i) = -TempArray(i)

@@ -68,7 +68,7 @@ Partial Module SolveMod
         With JctObj
             For i = 1 To MaxJctIndex
                 Jct = JctIndexFromRow(i)
-                With .Item(Jct)
+                With JctObj(Jct)
                     If .ShowInOutput And .JctType = 2 Then
                         RowCount2 = RowCount2 + 1
                         JctIndex(RowCount2) = Jct
@@ -153,7 +153,7 @@ Partial Module SolveMod
                             ValuesOverTime(E).Append(FormattedNumber(Vals(jj), MinVal, MaxVal, OutputData.Digits)).Append(vbTab)
                         Else
                             'Test for special solution condition
-                            If JctObj.Item(Jct).SolutionStatus <> 0 Then
+                            If JctObj(Jct).SolutionStatus <> 0 Then
                                 ValuesOverTime(E).Append(LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_STATUS, "No Solution", "", "", "", "", "", "")).Append(vbTab)
                             Else
                                 ValuesOverTime(E).Append(GetSpecialOutputText(Vals(jj))).Append(vbTab)

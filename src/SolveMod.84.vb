@@ -215,7 +215,7 @@ Partial Module SolveMod
 
         Dim i As Integer
         For i = 1 To MaxJctIndex
-            If JctObj(i).JctType = jcttypeEnum.jcttypeTeeWye Then
+            If JctObj(i).JctType = JunctionTypeEnum.TEE_AND_WYE Then
                 If JctObj(i).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange Then
                     Dim hasEnumError As Boolean = False
 
@@ -377,7 +377,7 @@ Partial Module SolveMod
         Dim TempPipeIndex As Integer
 
         CheckValveStateChange = False
-        If JctObj(JctIndex).JctType <> jcttypeEnum.jcttypeCheckValve Then Exit Function
+        If JctObj(JctIndex).JctType <> JunctionTypeEnum.CHECK_VALVE Then Exit Function
         LegIndex = JctObj(JctIndex).JctInWhichLeg
         CheckVal = JctObj(JctIndex).JCheckValve
         Select Case CheckVal.ValveState
@@ -449,7 +449,7 @@ Partial Module SolveMod
 
 
         ReliefValveStateChange = False
-        If JctObj(JctIndex).JctType <> jcttypeEnum.jcttypeReliefValve Then Exit Function
+        If JctObj(JctIndex).JctType <> JunctionTypeEnum.RELIEF_VALVE Then Exit Function
         Rel = JctObj(JctIndex).JReliefValve
         ' An open valve with manual closing is never reported as closing.
         If Rel.ValveState = reliefvalveOpenCloseEnum.reliefvalveOpen And Rel.ClosingType = reliefValveClosingType.ManualClose Then Exit Function
@@ -557,7 +557,7 @@ Partial Module SolveMod
     ''' </summary>
     Private Sub CheckAndResetControlValveState(ByVal JctIndex As Integer)
         If FORMMDI.AnalysisType <> analysisTypeEnum.analysisTypeSteady Then Exit Sub
-        If JctObj(JctIndex).JctType <> jcttypeEnum.jcttypeControlValve Then Exit Sub
+        If JctObj(JctIndex).JctType <> JunctionTypeEnum.CONTROL_VALVE Then Exit Sub
 
         Dim LegHolder1 As Integer
         Dim DelP As Single

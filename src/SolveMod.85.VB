@@ -58,7 +58,7 @@ Partial Module SolveMod
                 PStag1 = GlobalDeclarations.PipeObj(GlobalDeclarations.JctObj(JctIndex).PipeIndex(1)).OutputPressureStag(2)
                 PStag2 = GlobalDeclarations.PipeObj(GlobalDeclarations.JctObj(JctIndex).PipeIndex(2)).OutputPressureStag(1)
                 PDiff = PStag1 - PStag2
-                If (SolverLegObj(DownLegNum).FlowLeg < 0) And SolverLegObj(DownLegNum).LegType < LegTypeEnum.LegTypePump Then
+                If (SolverLegObj(DownLegNum).FlowLeg < 0) And SolverLegObj(DownLegNum).LegType < SolverLegObject.legtypeEnum.LegTypePump Then
                     ValveFailedFlag = 2
                     ControlValveStateChange = True
                     If PDiff < 0 Then
@@ -67,7 +67,7 @@ Partial Module SolveMod
                         SolverFailureState = GlobalDeclarations.CVFailedCause.CVFailedOutletBackflowAddPressureNeeded
                     End If
                     PressureDeficit = dp_deficit
-                ElseIf ((PDiff < 0) And (SolverLegObj(DownLegNum).LegType < LegTypeEnum.LegTypePump)) Then
+                ElseIf ((PDiff < 0) And (SolverLegObj(DownLegNum).LegType < SolverLegObject.legtypeEnum.LegTypePump)) Then
                     ValveFailedFlag = 1
                     ControlValveStateChange = True
                     SolverFailureState = GlobalDeclarations.CVFailedCause.CVFailedInletAddPressureNeeded
@@ -88,7 +88,7 @@ Partial Module SolveMod
                 PStag1 = GlobalDeclarations.PipeObj(GlobalDeclarations.JctObj(JctIndex).PipeIndex(1)).OutputPressureStag(2)
                 PStag2 = GlobalDeclarations.PipeObj(GlobalDeclarations.JctObj(JctIndex).PipeIndex(2)).OutputPressureStag(1)
                 PDiff = PStag1 - PStag2
-                If (SolverLegObj(DownLegNum).FlowLeg < 0) And SolverLegObj(DownLegNum).LegType < LegTypeEnum.LegTypePump Then
+                If (SolverLegObj(DownLegNum).FlowLeg < 0) And SolverLegObj(DownLegNum).LegType < SolverLegObject.legtypeEnum.LegTypePump Then
                     ValveFailedFlag = 1
                     ControlValveStateChange = True
                     If PDiff < 0 Then
@@ -97,7 +97,7 @@ Partial Module SolveMod
                         SolverFailureState = GlobalDeclarations.CVFailedCause.CVFailedInletBacklowAddPressureNeeded
                     End If
                     PressureDeficit = dp_deficit
-                ElseIf ((PDiff < 0) And SolverLegObj(DownLegNum).LegType < LegTypeEnum.LegTypePump) Then
+                ElseIf ((PDiff < 0) And SolverLegObj(DownLegNum).LegType < SolverLegObject.legtypeEnum.LegTypePump) Then
                     ValveFailedFlag = 2
                     ControlValveStateChange = True
                     SolverFailureState = GlobalDeclarations.CVFailedCause.CVFailedOutletAddPressureNeeded
@@ -118,7 +118,7 @@ Partial Module SolveMod
                 PStag1 = GlobalDeclarations.PipeObj(GlobalDeclarations.JctObj(JctIndex).PipeIndex(1)).OutputPressureStag(2)
                 PStag2 = GlobalDeclarations.PipeObj(GlobalDeclarations.JctObj(JctIndex).PipeIndex(2)).OutputPressureStag(1)
                 PDiff = PStag1 - PStag2
-                If ((PDiff < 0) And (SolverLegObj(DownLegNum).LegType < LegTypeEnum.LegTypePump)) Then
+                If ((PDiff < 0) And (SolverLegObj(DownLegNum).LegType < SolverLegObject.legtypeEnum.LegTypePump)) Then
                     ValveFailedFlag = 1
                     ControlValveStateChange = True
                     SolverFailureState = GlobalDeclarations.CVFailedCause.CVFailedInletAddPressureNeeded

@@ -244,7 +244,7 @@ Partial Module SolveMod
                                         ' 100. ControlType 1 keeps FlowControlSolver as it stands.
                                         If .ControlType = 1 Then
                                         ElseIf .ControlType = 0 Then
-                                            .FlowControlSolver = .SpecificVolumeControl(diaChangeEnum.diaSolver) * .getDensity(1)
+                                            .FlowControlSolver = .FlowControlVolFlow(diaChangeEnum.diaSolver) * .getDensity(1)
                                         End If
 
                                         If Not NearRealNumbers(JctObj(Jct).FlowJct, .FlowControlSolver, 0.99999) Then
@@ -340,7 +340,7 @@ Partial Module SolveMod
                             End With
                         Case jtypHeatExch
                             With .JHeatExch
-                                JctConstant(Jct, 0) = .K(diaChangeEnum.diaSolver) / JctObj(Jct).BaseAreaRatio() ^ 2 * .LossMultiplierValue
+                                JctConstant(Jct, 0) = .LossValue(diaChangeEnum.diaSolver) / JctObj(Jct).BaseAreaRatio() ^ 2 * .LossMultiplierValue
                             End With
                         Case jtypSpray
                             With .JSpray
@@ -478,7 +478,7 @@ Partial Module SolveMod
                         Case jtypXXX
                         Case jtypGenComp
                             With .JGenComp
-                                JctConstant(Jct, 0) = .K(diaChangeEnum.diaSolver) / JctObj(Jct).BaseAreaRatio() ^ 2 * .LossMultiplierValue
+                                JctConstant(Jct, 0) = .LossValue(diaChangeEnum.diaSolver) / JctObj(Jct).BaseAreaRatio() ^ 2 * .LossMultiplierValue
                             End With
                         Case jtypReliefValve
                             With .JReliefValve

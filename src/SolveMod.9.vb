@@ -56,7 +56,7 @@ Partial Module SolveMod
                 ' C, give A, B, C.
                 For j = 1 To .NumUniquePipes
 
-                    UPipe = .UniquePipeObj(j)
+                    UPipe = .UniquePipe(j)
 
                     With UPipe
                         For k = 1 To .NumCostItems

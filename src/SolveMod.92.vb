@@ -371,7 +371,7 @@ Continue2:
         Dim PipeReNumberArray(MaxPipeIndex) As Double
 
         ' Runs only while the ATKF method is still undefined.
-        If ComponentData.ATKFMethodUndefined() = False Then Exit Sub
+        If ComponentData.ATKFMethodUndefined = False Then Exit Sub
 
         ' With no system property change, the check continues only when viscosity has no
         ' temperature-based property.

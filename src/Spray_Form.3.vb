@@ -395,7 +395,7 @@ Private Sub LoadDataFromCustomObj(ByRef CustomIndex As Integer)
             FormJctObj.RawDataFileName = "None"
             Dim IncludeJctCurveDesc As Boolean = True
             'Set the values from the custom jct to the form.
-            Dim OutputString As String = ComponentData.CustomJctObj(CustomIndex)(1).BuildDataSetData(IncludeJctCurveDesc)
+            Dim OutputString As String = ComponentData.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(IncludeJctCurveDesc)
             Dim IndexInOut As Integer = 1
             TempRawDataObj.ParseDataSetData(OutputString, IndexInOut, IncludeJctCurveDesc)
             TempRawDataObj.RefKey = "None"

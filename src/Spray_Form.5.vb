@@ -576,14 +576,14 @@ EventExitSub:
             ' unused. With zero alerts it still has one empty slot.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For I = 1 To .NumDesignAlerts
-                SaveDAIDs(I) = .DesignAlertID(I)
+                SaveDAIDs(I) = .DesignAlertSetID(I)
             Next
             ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
             For I = 1 To .NumDesignAlerts
                 ' Every alert ID is kept in SaveDAIDs, but only alerts of version 2 or higher are
                 ' checked in the list. Older alerts stay saved while showing unchecked.
                 If .DesignAlertVersion(I) >= 2 Then
-                    Result = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(I))
+                    Result = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
                     If Result >= 0 Then
                         LST_DesignAlerts.SetItemChecked(Result, True)
                     End If

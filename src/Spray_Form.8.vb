@@ -540,7 +540,7 @@ Partial Friend Class Spray_Form
         If CurrentJctIndex > 0 Then
 
             For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                X = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlert(i))
+                X = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 If X >= 0 Then
                     LST_DesignAlerts.SetItemChecked(X, True)
                 End If

@@ -162,12 +162,12 @@ Partial Friend Class Tank
                                 Case 3
                                     ModelTransientUnits = PressureMaxUnits
                             End Select
-                            If ModelTransientUnits <> SourceTank.Transient(0).YUnits(1) And _
+                            If ModelTransientUnits <> SourceTank.TransientData(0).YUnits(1) And _
                                UnitsExist(ModelTransientUnits) And _
-                               SourceTank.Transient(0).YUnits(1) <> "Percent" Then
+                               SourceTank.TransientData(0).YUnits(1) <> "Percent" Then
                                 'error message will group properly with its
                                 'associated tab like it should (example: "Flow Tab - ...")
-                                sArray = "Junction J" & ToSTR(GlobalDeclarations.JctObj(ParentJctIndex).Number) & " - New transient data units (" & SourceTank.Transient(0).YUnits(1) & ") do not match original Tank Model/Transient Type units (" & ModelTransientUnits & ")."
+                                sArray = "Junction J" & ToSTR(GlobalDeclarations.JctObj(ParentJctIndex).Number) & " - New transient data units (" & SourceTank.TransientData(0).YUnits(1) & ") do not match original Tank Model/Transient Type units (" & ModelTransientUnits & ")."
                                 GlobalDeclarations.JctObj(ParentJctIndex).AddStringToErrorArray(sArray)
                                 sArray = "  -- Set the transient data units for J" & ToSTR(GlobalDeclarations.JctObj(ParentJctIndex).Number) & " by selecting the correct Tank Model/Transient Type units"
                                 GlobalDeclarations.JctObj(ParentJctIndex).AddStringToErrorArray(sArray)
@@ -178,7 +178,7 @@ Partial Friend Class Tank
                                 'clear all transient data
                                 ClearAllTransientData(0, False, 1)
                                 'copy transient data
-                                Transient(0).CopyMeFrom(SourceTank.Transient(0))
+                                TransientData(0).CopyMeFrom(SourceTank.TransientData(0))
                                 PctDependentValues = SourceTank.PctDependentValues
                             End If
                         End If
@@ -194,12 +194,12 @@ Partial Friend Class Tank
                                 Case 3
                                     ModelTransientUnits = PressureMaxUnits
                             End Select
-                            If ModelTransientUnits <> SourceTank.Transient(1).YUnits(1) And _
+                            If ModelTransientUnits <> SourceTank.TransientData(1).YUnits(1) And _
                                UnitsExist(ModelTransientUnits) And _
-                               SourceTank.Transient(1).YUnits(1) <> "Percent" Then
+                               SourceTank.TransientData(1).YUnits(1) <> "Percent" Then
                                 'error message will group properly with its
                                 'associated tab like it should (example: "Flow Tab - ...")
-                                sArray = "Junction J" & ToSTR(GlobalDeclarations.JctObj(ParentJctIndex).Number) & " - New transient data units (" & SourceTank.Transient(1).YUnits(1) & ") do not match original Tank Model/Transient Type units (" & ModelTransientUnits & ")."
+                                sArray = "Junction J" & ToSTR(GlobalDeclarations.JctObj(ParentJctIndex).Number) & " - New transient data units (" & SourceTank.TransientData(1).YUnits(1) & ") do not match original Tank Model/Transient Type units (" & ModelTransientUnits & ")."
                                 GlobalDeclarations.JctObj(ParentJctIndex).AddStringToErrorArray(sArray)
                                 sArray = "  -- Set the transient data units for J" & ToSTR(GlobalDeclarations.JctObj(ParentJctIndex).Number) & " by selecting the correct Tank Model/Transient Type units"
                                 GlobalDeclarations.JctObj(ParentJctIndex).AddStringToErrorArray(sArray)
@@ -210,7 +210,7 @@ Partial Friend Class Tank
                                 'clear all transient data
                                 ClearAllTransientData(1, False, 1)
                                 'copy transient data
-                                Transient(1).CopyMeFrom(SourceTank.Transient(1))
+                                TransientData(1).CopyMeFrom(SourceTank.TransientData(1))
                                 PctDependentValues = SourceTank.PctDependentValues
                             End If
                         End If

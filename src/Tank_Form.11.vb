@@ -442,7 +442,7 @@ Partial Friend Class Tank_Form
 
         'Open the Design Alert manager.(Must be modal)
         Dim ManagerForm As New DesignAlertMgr_Form()
-        ManagerForm.HideObjectList() = True
+        ManagerForm.HideObjectList = True
         ' ShowDialog blocks until the manager closes, so the reload below picks up its changes.
         ManagerForm.ShowDialog(Me)
 
@@ -563,9 +563,9 @@ Partial Friend Class Tank_Form
         If OPT_TableTab_DepthType_Elevation.Checked Then
             ' The chosen depth type is saved as the default for new tanks and written to the INI
             ' file.
-            ParameterData.TankDefaultUseElevation() = True
+            ParameterData.TankDefaultUseElevation = True
         Else
-            ParameterData.TankDefaultUseElevation() = False
+            ParameterData.TankDefaultUseElevation = False
         End If
 
         Write_INI_TankDefaultUseElevation()

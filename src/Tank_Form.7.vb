@@ -308,10 +308,10 @@ Partial Friend Class Tank_Form
                             ' wasted spaces are shon at the bottom of the grid
 
                             Call ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient,
-                                                      FormJctObj.JTank.Item(Index).NumDataPoints(), 1, True)
+                                                      FormJctObj.JTank.TransientData(Index).NumDataPoints(), 1, True)
 
 
-                            With FormJctObj.JTank.Item(Index)
+                            With FormJctObj.JTank.TransientData(Index)
                                 ' Points are 1-based and written to rows 1 upward, leaving row 0
                                 ' untouched.
                                 For j = 1 To .NumDataPoints
@@ -360,10 +360,10 @@ Partial Friend Class Tank_Form
                             ' wasted spaces are shon at the bottom of the grid
 
                             Call ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient,
-                                                      FormJctObj.JTank.Item(Index).NumDataPoints(), 1, True)
+                                                      FormJctObj.JTank.TransientData(Index).NumDataPoints(), 1, True)
 
 
-                            With FormJctObj.JTank.Item(Index)
+                            With FormJctObj.JTank.TransientData(Index)
                                 For j = 1 To .NumDataPoints
                                     'Fill Transient Data Grid
                                     'set the x value in the grid
@@ -604,7 +604,7 @@ Partial Friend Class Tank_Form
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For j = 1 To .NumDesignAlerts
-                SaveDAIDs(j) = .JunctionDAID(j)
+                SaveDAIDs(j) = .DesignAlertSetID(j)
             Next
         End With
 
@@ -617,7 +617,7 @@ Partial Friend Class Tank_Form
                 'If the version of the da is less than 2 don't display it in the list box
                 If .DesignAlertVersion(i) < 2 Then Continue For
                 ' Select item in list that corresponds to the Junction DAID
-                SelIndex = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .JunctionDAID(i))
+                SelIndex = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .DesignAlertSetID(i))
                 ' An alert id that is not found in the list is skipped without notice.
                 If SelIndex >= 0 Then
                     Me.LST_DesignAlerts.SetItemChecked(SelIndex, True)

@@ -586,7 +586,7 @@ Partial Class Tank_Form
                 FormJctObj.JTank(Index).ResetNumYGroups(2)
                 FormJctObj.JTank(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1, 0)
 
-                With FormJctObj.JTank.Item(Index)
+                With FormJctObj.JTank.TransientData(Index)
                     ' A table with no data points is cleared but not graphed.
                     If .NumDataPoints > 0 Then
                         ' Units come from the grid header row, columns 1 to 3. Line breaks in the
@@ -604,7 +604,7 @@ Partial Class Tank_Form
                 FormJctObj.JTank(Index).ResetNumYGroups(2)
                 FormJctObj.JTank(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1, 0)
 
-                With FormJctObj.JTank.Item(Index)
+                With FormJctObj.JTank.TransientData(Index)
                     If .NumDataPoints > 0 Then
                         .XUnits = GRD_TransientData_SecondTransient.TextMatrix(0, 1)
                         .YUnits(1) = GRD_TransientData_SecondTransient.TextMatrix(0, 2)

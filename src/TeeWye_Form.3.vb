@@ -169,7 +169,7 @@ Partial Friend Class TeeWye_Form
 	Private Sub SetFormObj()
         FormJctObj = Nothing
         FormJctObj = New JunctionCommon
-		FormJctObj.InitializeJctType(JCTTypeEnum.JCTType_TeeWye)
+		FormJctObj.InitializeJctType(JunctionTypeEnum.TEE_AND_WYE)
 		FormJctObj.ThisIsATempObj = True
 	End Sub
 

@@ -222,7 +222,7 @@ Partial Friend Class TeeWye_Form
             ' array still has one element.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlertID(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next
 
             ' Add Design Alerts to list
@@ -232,7 +232,7 @@ Partial Friend Class TeeWye_Form
                 ' Only alerts of version 2 or later are shown checked. Saving clears every alert
                 ' and re-adds only the checked items at version 2, so other alerts are not kept.
                 If .DesignAlertVersion(i) >= 2 Then
-                    index = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(i))
+                    index = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     If index >= 0 Then
                         LST_DesignAlerts.SetItemChecked(index, True)
                     End If

@@ -374,7 +374,7 @@ Partial Friend Class TeeWye_Form
 		' With CurrentJctIndex of zero, nothing is re-checked after the refill.
 		If Me.CurrentJctIndex > 0 Then
 			For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-				id = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, JctObj(CurrentJctIndex).DAIndex(i))
+				id = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
 				If id >= 0 Then
 					Me.LST_DesignAlerts.SetItemChecked(id, True)
 				End If

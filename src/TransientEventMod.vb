@@ -544,7 +544,7 @@ Module TransientEventMod
                                 ' of the junction's pipe connection given by EventFirstLocation.
                                 ' This needs EventFirstObjectIndex to already be a resolved
                                 ' junction index.
-                                AmbientP = GetPAmbientAt(PressureAmbientLocationEnum.UseLocation, 0, 0,
+                                AmbientP = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0,
                                                                 JctObj(SimpleEvnt.Data.EventFirstObjectIndex).PipeElevationFeet(SimpleEvnt.Data.EventFirstLocation), 0)
                             End If
                         End If

@@ -409,7 +409,7 @@ Partial Friend Class TransientOutputFile
         For Costphase As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeLastValue
             If PipeParamRecOrderCostReport(Costphase) > 0 Then
                 For CompCnt As Integer = 1 To MaxPipeIndex
-                    DollarDec = PipeObj(CompCnt).GetCostForType(Costphase, objtypePipe)
+                    DollarDec = PipeObj(CompCnt).GetCostForType(Costphase, objtypesEnum.objtypePipe)
                     'Record
                     If Not ASCIIFile Then
                         FilePut(OutFileNum, DollarDec)
@@ -437,7 +437,7 @@ Partial Friend Class TransientOutputFile
         For Costphase As optobjCostTypeEnum = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeLastValue
             If PipeParamRecOrderCostReport(Costphase) > 0 Then
                 For CompCnt As Integer = 1 To MaxPipeIndex
-                    DollarDec = PipeObj(CompCnt).GetCostForType(Costphase, objtypeAddLoss)
+                    DollarDec = PipeObj(CompCnt).GetCostForType(Costphase, objtypesEnum.objtypeAddLoss)
                     'Record
                     If Not ASCIIFile Then
                         FilePut(OutFileNum, DollarDec)

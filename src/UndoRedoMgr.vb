@@ -768,17 +768,17 @@ Friend Class UndoRedoMgr
                 With JctObj(PipeObj(PipeIndexFromTag(PipeTag)).UpstreamJctIndex)
                     RefString.Append(PARAM_SEP_TOKEN & CStr(.Number))
                     Select Case .JctType
-                        Case JctTypeEnum.jctPARALLELTANK
+                        Case JunctionTypeEnum.jctPARALLELTANK
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.LossType(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.R_D(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.PipeDepthElev(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
-                        Case JctTypeEnum.jctBRANCH, JctTypeEnum.jctBRANCHWITHCV
+                        Case JunctionTypeEnum.BRANCH, JunctionTypeEnum.jctBRANCHWITHCV
                             RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
-                        Case JctTypeEnum.jctPRESSUREKNOWN, JctTypeEnum.jctPRESSUREKNOWNWITHCV
+                        Case JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.jctPRESSUREKNOWNWITHCV
                             RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
@@ -789,17 +789,17 @@ Friend Class UndoRedoMgr
                 With JctObj(PipeObj(PipeIndexFromTag(PipeTag)).DownstreamJctIndex)
                     RefString.Append(PARAM_SEP_TOKEN & .Number)
                     Select Case .JctType
-                        Case JctTypeEnum.jctPARALLELTANK
+                        Case JunctionTypeEnum.jctPARALLELTANK
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.LossType(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.R_D(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JTank.PipeDepthElev(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
-                        Case JctTypeEnum.jctBRANCH, JctTypeEnum.jctBRANCHWITHCV
+                        Case JunctionTypeEnum.BRANCH, JunctionTypeEnum.jctBRANCHWITHCV
                             RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
-                        Case JctTypeEnum.jctPRESSUREKNOWN, JctTypeEnum.jctPRESSUREKNOWNWITHCV
+                        Case JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.jctPRESSUREKNOWNWITHCV
                             RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                             RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
@@ -819,17 +819,17 @@ Friend Class UndoRedoMgr
                         RefString.Append(PARAM_SEP_TOKEN & PipeTag.ToString)
                         RefString.Append(COMPONENT_SEP_TOKEN & CStr(.Number))
                         Select Case .JctType
-                            Case JctTypeEnum.jctPARALLELTANK
+                            Case JunctionTypeEnum.jctPARALLELTANK
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.LossType(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.R_D(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.PipeDepthElev(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
-                            Case JctTypeEnum.jctBRANCH, JctTypeEnum.jctBRANCHWITHCV
+                            Case JunctionTypeEnum.BRANCH, JunctionTypeEnum.jctBRANCHWITHCV
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
-                            Case JctTypeEnum.jctPRESSUREKNOWN, JctTypeEnum.jctPRESSUREKNOWNWITHCV
+                            Case JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.jctPRESSUREKNOWNWITHCV
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
@@ -841,17 +841,17 @@ Friend Class UndoRedoMgr
                         RefString.Append(PARAM_SEP_TOKEN & PipeTag.ToString)
                         RefString.Append(COMPONENT_SEP_TOKEN & .Number)
                         Select Case .JctType
-                            Case JctTypeEnum.jctPARALLELTANK
+                            Case JunctionTypeEnum.jctPARALLELTANK
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.LossType(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.R_D(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JTank.PipeDepthElev(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
-                            Case JctTypeEnum.jctBRANCH, JctTypeEnum.jctBRANCHWITHCV
+                            Case JunctionTypeEnum.BRANCH, JunctionTypeEnum.jctBRANCHWITHCV
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JBranch.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
-                            Case JctTypeEnum.jctPRESSUREKNOWN, JctTypeEnum.jctPRESSUREKNOWNWITHCV
+                            Case JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.jctPRESSUREKNOWNWITHCV
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.K_In(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.K_Out(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)
                                 RefString.Append(COMPONENT_SEP_TOKEN & .JPresKnown.ElevationDelta(.GetPipeConnectIndexFromPipeIndex(PipeIndexFromTag(PipeTag))).ToString)

@@ -466,16 +466,16 @@ Partial Friend Class Valve
 
             Select Case AbsoluteTime
 
-                Case GlobalDeclarations.absoluteTimeEnum.DefaultTime
+                Case TRANS_INIT_TIME
                     DisableField = AddCheckBoxGridRow(GEGrid, "Transient Initiation", "Start Time", 0, 121, "", False, "")
 
-                Case GlobalDeclarations.absoluteTimeEnum.FirstOnlyTime
+                Case TRANS_INIT_SINGLE_EVENT
                     DisableField = AddCheckBoxGridRow(GEGrid, "Transient Initiation", "Single Event", 0, 121, "", False, "")
 
-                Case GlobalDeclarations.absoluteTimeEnum.FirstSubsequentRelative
+                Case TRANS_INIT_CYCLIC_DUAL
                     DisableField = AddCheckBoxGridRow(GEGrid, "Transient Initiation", "Cyclic Dual Events", 0, 121, "", False, "")
 
-                Case GlobalDeclarations.absoluteTimeEnum.SequentialRelative
+                Case TRANS_INIT_SEQUENTIAL_DUAL
                     DisableField = AddCheckBoxGridRow(GEGrid, "Transient Initiation", "Sequential Dual Events", 0, 121, "", False, "")
 
             End Select

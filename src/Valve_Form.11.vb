@@ -610,7 +610,7 @@ Partial Friend Class Valve_Form
                 FRM_GroveFlexFlo.Visible = True
                 CHK_GroveFlexFlo.CheckState = System.Windows.Forms.CheckState.Checked
                 'Load FlexFlo data
-                DataChanged = Change_ComboBox_ListIndex(CMB_GroveFlexFloUnits, .Item(1).XUnits, False, False, False)
+                DataChanged = Change_ComboBox_ListIndex(CMB_GroveFlexFloUnits, .TransientData(1).XUnits, False, False, False)
             Else
                 CHK_GroveFlexFlo.CheckState = System.Windows.Forms.CheckState.Unchecked
             End If
@@ -680,7 +680,7 @@ Partial Friend Class Valve_Form
             ' A grid is filled only when TransientDataIndexFirstTransient or
             ' TransientDataIndexSecondTransient equals the loop index, 0 or 1.
             For Index = 0 To 1
-                With .Item(Index)
+                With .TransientData(Index)
                     Select Case Index
                         Case TransientDataIndexFirstTransient
                             Call ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .NumDataPoints, 1, True)
@@ -906,7 +906,7 @@ Partial Friend Class Valve_Form
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For Index = 1 To .NumDesignAlerts
-                SaveDAIDs(Index) = .DesignAlertID(Index)
+                SaveDAIDs(Index) = .DesignAlertSetID(Index)
             Next Index
             Call ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, ParameterEnum.pDesignAlertID, True)
 
@@ -914,7 +914,7 @@ Partial Friend Class Valve_Form
             ' missing from the list are skipped.
             For Index = 1 To .NumDesignAlerts
                 If Not .DesignAlertVersion(Index) < 2 Then
-                    i = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(Index))
+                    i = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Index))
                     If i >= 0 Then
                         LST_DesignAlerts.SetItemChecked(i, True)
                     End If

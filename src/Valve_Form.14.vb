@@ -304,15 +304,15 @@ Partial Friend Class Valve_Form
                     ' Percent-open mode reads one Y column from the grid; the other modes read
                     ' two.
                     If Not OPT_AbsoluteTransient_OpenPct.Checked Then
-                        FormJctObj.JValve.ItemByNumber(Index).ResetNumYGroups(2)
-                        FormJctObj.JValve.ItemByNumber(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1)
+                        FormJctObj.JValve.TransientData(Index).ResetNumYGroups(2)
+                        FormJctObj.JValve.TransientData(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1)
                     Else
-                        FormJctObj.JValve.ItemByNumber(Index).ResetNumYGroups(1)
-                        FormJctObj.JValve.ItemByNumber(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1)
+                        FormJctObj.JValve.TransientData(Index).ResetNumYGroups(1)
+                        FormJctObj.JValve.TransientData(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1)
                     End If
                 End With
 
-                With FormJctObj.JValve.ItemByNumber(Index)
+                With FormJctObj.JValve.TransientData(Index)
 
                     ' Nothing is graphed when the transient has no data points.
                     If .NumDataPoints > 0 Then
@@ -325,9 +325,9 @@ Partial Friend Class Valve_Form
                             .YUnits(2) = GRD_TransientData_FirstTransient.TextMatrix(0, 3)
                             ' Line breaks in the header units are replaced with spaces for the
                             ' graph labels.
-                            DisplayQuickGraphData(Me, FormJctObj.JValve.ItemByNumber(Index), , , "Junction J" & FormJctObj.Number.ToString & " Transient Data", 2, FormJctObj.JValve.ItemByNumber(Index).YUnits(2), .YUnits(1).Replace(Environment.NewLine, " "), .YUnits(2).Replace(Environment.NewLine, " "))
+                            DisplayQuickGraphData(Me, FormJctObj.JValve.TransientData(Index), , , "Junction J" & FormJctObj.Number.ToString & " Transient Data", 2, FormJctObj.JValve.TransientData(Index).YUnits(2), .YUnits(1).Replace(Environment.NewLine, " "), .YUnits(2).Replace(Environment.NewLine, " "))
                         Else
-                            DisplayQuickGraphData(Me, FormJctObj.JValve.ItemByNumber(Index), , , "Junction J" & FormJctObj.Number.ToString & " Transient Data", 0)
+                            DisplayQuickGraphData(Me, FormJctObj.JValve.TransientData(Index), , , "Junction J" & FormJctObj.Number.ToString & " Transient Data", 0)
                         End If
 
                     End If
@@ -338,15 +338,15 @@ Partial Friend Class Valve_Form
                 With GRD_TransientData_SecondTransient
                     FormJctObj.JValve.ClearAllTransientData(Index, , 1) 'clear out all data first
                     If Not OPT_AbsoluteTransient_OpenPct.Checked Then
-                        FormJctObj.JValve.ItemByNumber(Index).ResetNumYGroups(2)
-                        FormJctObj.JValve.ItemByNumber(Index).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1)
+                        FormJctObj.JValve.TransientData(Index).ResetNumYGroups(2)
+                        FormJctObj.JValve.TransientData(Index).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1)
                     Else
-                        FormJctObj.JValve.ItemByNumber(Index).ResetNumYGroups(1)
-                        FormJctObj.JValve.ItemByNumber(Index).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1)
+                        FormJctObj.JValve.TransientData(Index).ResetNumYGroups(1)
+                        FormJctObj.JValve.TransientData(Index).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1)
                     End If
                 End With
 
-                With FormJctObj.JValve.ItemByNumber(Index)
+                With FormJctObj.JValve.TransientData(Index)
 
                     If .NumDataPoints > 0 Then
 
@@ -355,9 +355,9 @@ Partial Friend Class Valve_Form
 
                         If Not OPT_AbsoluteTransient_OpenPct.Checked Then
                             .YUnits(2) = GRD_TransientData_SecondTransient.TextMatrix(0, 3)
-                            DisplayQuickGraphData(Me, FormJctObj.JValve.ItemByNumber(Index), , , "Junction J" & FormJctObj.Number.ToString & " Transient Data", 2, FormJctObj.JValve.ItemByNumber(Index).YUnits(2), .YUnits(1).Replace(Environment.NewLine, " "), .YUnits(2).Replace(Environment.NewLine, " "))
+                            DisplayQuickGraphData(Me, FormJctObj.JValve.TransientData(Index), , , "Junction J" & FormJctObj.Number.ToString & " Transient Data", 2, FormJctObj.JValve.TransientData(Index).YUnits(2), .YUnits(1).Replace(Environment.NewLine, " "), .YUnits(2).Replace(Environment.NewLine, " "))
                         Else
-                            DisplayQuickGraphData(Me, FormJctObj.JValve.ItemByNumber(Index), , , "Junction J" & FormJctObj.Number.ToString & " Transient Data", 0)
+                            DisplayQuickGraphData(Me, FormJctObj.JValve.TransientData(Index), , , "Junction J" & FormJctObj.Number.ToString & " Transient Data", 0)
                         End If
 
                     End If
@@ -441,9 +441,9 @@ Partial Friend Class Valve_Form
                         End If
 
                         If OPT_AbsoluteTransient_OpenPct.Checked Then
-                            .ItemByNumber(i).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1)
+                            .TransientData(i).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1)
                         Else
-                            .ItemByNumber(i).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1)
+                            .TransientData(i).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1)
                         End If
 
                         ' Any checked state other than Unchecked, including Indeterminate, turns
@@ -459,9 +459,9 @@ Partial Friend Class Valve_Form
                         End If
 
                         If OPT_AbsoluteTransient_OpenPct.Checked Then
-                            .ItemByNumber(i).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1)
+                            .TransientData(i).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1)
                         Else
-                            .ItemByNumber(i).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1)
+                            .TransientData(i).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1)
                         End If
 
                         .RepeatTransient(i) = CHK_RepeatTransient_SecondTransient.CheckState <> System.Windows.Forms.CheckState.Unchecked
@@ -494,28 +494,28 @@ Partial Friend Class Valve_Form
             ' second only when LossType is 1. Mode 1 stores "Percent" for both groups. Mode 2 sets
             ' the first group to "Percent" and leaves the second group's units unchanged.
             If .PctDependentValues = 0 Then
-                .ItemByNumber(0).YUnits(1) = "None"
-                .ItemByNumber(1).YUnits(1) = "None"
+                .TransientData(0).YUnits(1) = "None"
+                .TransientData(1).YUnits(1) = "None"
                 If .LossType = 1 Then
-                    .ItemByNumber(0).YUnits(2) = CMB_RestrictedAreaUnits.Text
-                    .ItemByNumber(1).YUnits(2) = CMB_RestrictedAreaUnits.Text
+                    .TransientData(0).YUnits(2) = CMB_RestrictedAreaUnits.Text
+                    .TransientData(1).YUnits(2) = CMB_RestrictedAreaUnits.Text
                 Else
-                    .ItemByNumber(0).YUnits(2) = "None"
-                    .ItemByNumber(1).YUnits(2) = "None"
+                    .TransientData(0).YUnits(2) = "None"
+                    .TransientData(1).YUnits(2) = "None"
                 End If
             Else
-                .ItemByNumber(0).YUnits(1) = "Percent"
-                .ItemByNumber(1).YUnits(1) = "Percent"
+                .TransientData(0).YUnits(1) = "Percent"
+                .TransientData(1).YUnits(1) = "Percent"
                 If .PctDependentValues = 1 Then
-                    .ItemByNumber(0).YUnits(2) = "Percent"
-                    .ItemByNumber(1).YUnits(2) = "Percent"
+                    .TransientData(0).YUnits(2) = "Percent"
+                    .TransientData(1).YUnits(2) = "Percent"
                 End If
             End If
 
             If .GroveFlexflowUsed Then
-                .ItemByNumber(1).XUnits = CMB_GroveFlexFloUnits.Text
+                .TransientData(1).XUnits = CMB_GroveFlexFloUnits.Text
             Else
-                .ItemByNumber(1).XUnits = ComponentData.ParameterData.PreferredUnits(eParametersEnum.Time)
+                .TransientData(1).XUnits = ComponentData.ParameterData.PreferredUnits(eParametersEnum.Time)
             End If
 
             For i = 0 To 1
@@ -602,7 +602,7 @@ Partial Friend Class Valve_Form
             Else
                 'Initialize Flags if the data set is empty
                 If .TransientSpecialCondition > 0 Then
-                    If .ItemByNumber(0).NumDataPoints = 0 And .ItemByNumber(1).NumDataPoints = 0 Then
+                    If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then
                         .TransientSpecialCondition = 0
                     End If
                 End If

@@ -42,9 +42,9 @@ Partial Friend Class Valve_Form
                         BaseDiameter = -1
                     Else
                         If BaseAreaType = GlobalDeclarations.BaseAreaTypeEnum.baseareaUpstream Then
-                            BaseDiameter = PipeObj(PipeIndex).get_IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
+                            BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
                         Else
-                            BaseDiameter = PipeObj(PipeIndex).get_IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
+                            BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
                         End If
                     End If
                 End If
@@ -57,9 +57,9 @@ Partial Friend Class Valve_Form
                         BaseDiameter = -1
                     Else
                         If BaseAreaType = GlobalDeclarations.BaseAreaTypeEnum.baseareaUpstream Then
-                            BaseDiameter = PipeObj(PipeIndex).get_IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
+                            BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
                         Else
-                            BaseDiameter = PipeObj(PipeIndex).get_IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
+                            BaseDiameter = PipeObj(PipeIndex).IDFeet(GlobalDeclarations.diaChangeEnum.diaInputReduced)
                         End If
                     End If
                 End If

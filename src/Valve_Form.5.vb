@@ -426,7 +426,7 @@ Partial Friend Class Valve_Form
             FormJctObj.RawDataFileName = "None"
 
             ' Setup for parsing
-            CurKey = ComponentData.CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+            CurKey = ComponentData.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
             CurIndex = 1
             TempRawDataObj.ParseDataSetData(CurKey, CurIndex, True)
             TempRawDataObj.RefKey = "None"

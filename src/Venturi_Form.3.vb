@@ -621,7 +621,7 @@ Partial Friend Class Venturi_Form
             ' than a file.
             FormJctObj.RawDataFileName = "None"
 
-            DataArray = CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+            DataArray = CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
             DataNumRows = 1
 
             Call TempRawDataObj.ParseDataSetData(DataArray, DataNumRows, True)

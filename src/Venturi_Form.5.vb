@@ -618,14 +618,14 @@ Partial Friend Class Venturi_Form
 			' This is a 1-based copy of the alerts as loaded, and slot 0 is not used.
 			ReDim SaveDAIDs(NumSaveDAIDs)
 			For I = 1 To .NumDesignAlerts
-				SaveDAIDs(I) = .DesignAlert(I)
+				SaveDAIDs(I) = .DesignAlertSetID(I)
 			Next 
 			DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
 			
 			For I = 1 To .NumDesignAlerts
 				' Only alerts of version 2 or higher are checked in the list.
 				If .DesignAlertVersion(I) >= 2 Then
-					ItemIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlert(I))
+					ItemIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
 					If ItemIndex >= 0 Then LST_DesignAlerts.SetItemChecked(ItemIndex, True)
 				End If
 			Next 

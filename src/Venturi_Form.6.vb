@@ -305,7 +305,7 @@ Partial Friend Class Venturi_Form
             ' Alerts are rebuilt from the checked list each time, so unchecked alerts are dropped.
             .ClearAllDesignAlerts()
             For Each selection As AFTListItem In LST_DesignAlerts.CheckedItems
-                .AddDesignAlert(selection.Value, DesignAlert.TypeEnum.InfoBox, objtypesEnum.objtypeJct)
+                .AddDesignAlert(selection.Value, 2, objtypesEnum.objtypeJct)
             Next
         End With
 

@@ -341,7 +341,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     End Sub
 
     Public Sub ArrangeForm()
-        SetFormStyles(Me)
+        SetFormStyles(Me, 0)
     End Sub
 
     Private Sub LoadColorMap()
@@ -350,13 +350,13 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         LoadColorMapList()
         Call SetupColorMapGrid()
         Call Initialize_GRD_Results(GRD_AvailableParameters)
-        Call LoadParamGridGroupFromParamObject("Pipe Parameters", ComponentData.OutputParamGroupEnum.paramGroupPipe, 198, ComponentData.PipeOutputParams)
+        Call LoadParamGridGroupFromParamObject("Pipe Parameters", ComponentData.OutputParamGroupEnum.paramGroupPipe, 198, ComponentData.PipeOutputParams, False, True)
         Dim AppStr As String = ""
         If GetAppNumber(AppStr) > 6 Then
             Call LoadParamGridGroupFromParamObjectTransient("Pipe Max/Min Parameters", ComponentData.OutputParamGroupEnum.paramGroupPipeTransient, 57, ComponentData.PipeTransOutputParams, True)
         End If
         If SSLEnabled Then
-            Call LoadParamGridGroupFromParamObject("Pipe Slurry Parameters", ComponentData.OutputParamGroupEnum.paramGroupSlurry, 90, ComponentData.SlurryOutputParams)
+            Call LoadParamGridGroupFromParamObject("Pipe Slurry Parameters", ComponentData.OutputParamGroupEnum.paramGroupSlurry, 90, ComponentData.SlurryOutputParams, False, True)
         End If
         SizeGridGeneric(GRD_AvailableParameters)
         GRD_AvailableParameters.ColWidth(0) = 55

@@ -15,12 +15,12 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
         'Make sure a row on the grid is selected
         If (GRD_ColorMap.Selection.TopRow <= 0) Or (GRD_ColorMap.Selection.TopRow >= GRD_ColorMap.Rows) Then
-            ShowMessage("No row is selected.")
+            ShowMessage("No row is selected.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         Else
 
             ' Grid row 0 is the header, so grid row 1 maps to color map index 0.
-            LocalColorMapInfo.UserEditColorMap(Graphics.ColorMapInfo.UserEditType.RemoveRow, GRD_ColorMap.Selection.TopRow - 1)
+            LocalColorMapInfo.UserEditColorMap(Graphics.ColorMapInfo.UserEditType.RemoveRow, GRD_ColorMap.Selection.TopRow - 1, Nothing)
             ' Guard the combo update so TextChanged does not overwrite the condition count that
             ' the edit just produced.
             LoadFlag = True
@@ -107,12 +107,12 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         ' 161 grid rows is 160 conditions plus the header row, matching the 160 cap on the combo.
         If GRD_ColorMap.Rows = 161 Then
 
-            ShowMessage("The maximum number of conditions is 160.")
+            ShowMessage("The maximum number of conditions is 160.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
         LoadFlag = True
-        LocalColorMapInfo.UserEditColorMap(Graphics.ColorMapInfo.UserEditType.AddRow, 0)
+        LocalColorMapInfo.UserEditColorMap(Graphics.ColorMapInfo.UserEditType.AddRow, 0, Nothing)
         CMB_NumberOfConditions.Text = LocalColorMapInfo.NumberOfConditions
         LoadFlag = False
         ColorMapConfigurationChanged()
@@ -122,7 +122,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
     End Sub
     Private Sub BTN_ReverseColorSpread_Click(sender As Object, e As EventArgs) Handles BTN_ReverseColorSpread.Click
-        LocalColorMapInfo.UserEditColorMap(Graphics.ColorMapInfo.UserEditType.ReverseColors, 0)
+        LocalColorMapInfo.UserEditColorMap(Graphics.ColorMapInfo.UserEditType.ReverseColors, 0, Nothing)
         ColorMapConfigurationChanged()
         LocalColorMapInfo.LoadColorMapIntoGrid(GRD_ColorMap)
         EnableOrDisableButtons()

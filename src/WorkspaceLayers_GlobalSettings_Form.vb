@@ -49,14 +49,14 @@ Public Class WorkspaceLayers_GlobalSettings_Form
 
         With LST_TextOptions
             .BindStart()
-            .RENVEVIAListAdd("Show Analysis Title", textoptEnum.titlename)
-            .RENVEVIAListAdd("Show Input Filename", textoptEnum.filename)
+            .RENVEVIAListAdd("Show Analysis Title", WorkspaceLayers_GlobalSettings.textoptEnum.textoptTitle)
+            .RENVEVIAListAdd("Show Input Filename", WorkspaceLayers_GlobalSettings.textoptEnum.textoptFileName)
 
             Dim AppNum As String = ""
-            If GetAppNumber(AppNum) <> 18 Then .RENVEVIAListAdd("Show Scenario Name", textoptEnum.scenarioname) 'DHM Does not have scenarios
+            If GetAppNumber(AppNum) <> 18 Then .RENVEVIAListAdd("Show Scenario Name", WorkspaceLayers_GlobalSettings.textoptEnum.textoptScenarioName) 'DHM Does not have scenarios
 
-            .RENVEVIAListAdd("Show Units in Legend", textoptEnum.showunits)
-            If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS And XTSEnabled Then .RENVEVIAListAdd("Show Time for Displayed Results", textoptEnum.ShowTime)
+            .RENVEVIAListAdd("Show Units in Legend", WorkspaceLayers_GlobalSettings.textoptEnum.textoptLegendUnits)
+            If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS And XTSEnabled Then .RENVEVIAListAdd("Show Time for Displayed Results", WorkspaceLayers_GlobalSettings.textoptEnum.textoptXTSTime)
 
             .BindEnd()
 
@@ -181,7 +181,7 @@ Public Class WorkspaceLayers_GlobalSettings_Form
 
         ' Only the units option needs every layer reapplied; the other options just need the title
         ' and legend refreshed.
-        If CType(LST_TextOptions.RENVEVIAList(e.Index).Value, WorkspaceLayers_GlobalSettings.textoptEnum) = WorkspaceLayers_GlobalSettings.textoptEnum.showunits Then
+        If CType(LST_TextOptions.RENVEVIAList(e.Index).Value, WorkspaceLayers_GlobalSettings.textoptEnum) = WorkspaceLayers_GlobalSettings.textoptEnum.textoptLegendUnits Then
             Call ApplyCurrentLayersToWorkspace() 'refresh LL for show units change
         End If
 

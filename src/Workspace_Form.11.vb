@@ -182,6 +182,16 @@ Partial Friend Class Workspace_Form
         SetRenumberCursor(False)
     End Sub
 
+    ' Shows the junction or pipe renumber cursor over DiagramRenumber, after what the renumber
+    ' wizard renumbers (option 0 is junctions). MouseDown does not change the cursor.
+    Private Sub SetRenumberCursor(ByVal MouseDown As Boolean)
+        If GetOption(FORMMDI.Renumberer.FRM_ObjectRenumber, -1) = 0 Then
+            DiagramRenumber.Cursor = CursorRenumberJct
+        Else
+            DiagramRenumber.Cursor = CursorRenumberPipe
+        End If
+    End Sub
+
 #End Region 'Diagram Renumber Mouse Events
 
 #End Region 'DiagramWS Mouse Events

@@ -68,7 +68,7 @@ Partial Friend Class Workspace_Form
                         Dim theMessage As New System.Text.StringBuilder
                         theMessage.AppendLine("There was a problem loading the background image.")
                         theMessage.Append("File Not Found: ").AppendLine(ex.Message)
-                        ShowMessage(theMessage,, MessageBoxIcon.Exclamation, Me)
+                        ShowMessage(theMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                         ' In each failure branch the field keeps the new path while the exists
                         ' flag is false; only the outer handler clears both.
                         BackgroundPictureExists = False
@@ -76,7 +76,7 @@ Partial Friend Class Workspace_Form
                         Dim theMessage As New System.Text.StringBuilder
                         theMessage.AppendLine("There was a problem loading the background image.")
                         theMessage.Append("Workspace out of memory. Try restarting " & AFTAppName & " to free up memory.")
-                        ShowMessage(theMessage,, MessageBoxIcon.Exclamation, Me)
+                        ShowMessage(theMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                         BackgroundPictureExists = False
                     Catch ex As Exception
                         Dim theMessage As New System.Text.StringBuilder
@@ -84,7 +84,7 @@ Partial Friend Class Workspace_Form
                         theMessage.AppendLine("It may be too large or the wrong file type.")
                         theMessage.AppendLine()
                         theMessage.AppendLine("Try making your background image smaller and then rescale the image under ""Tools-->Options"".")
-                        ShowMessage(theMessage,, MessageBoxIcon.Exclamation, Me)
+                        ShowMessage(theMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                         BackgroundPictureExists = False
                     End Try
                 End If

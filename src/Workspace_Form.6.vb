@@ -278,7 +278,7 @@ Partial Friend Class Workspace_Form
                     With ComponentData.AnnotationMgr
                         ' SetDefaults returns the annotation used from here on, so the Line check
                         ' and the undo ID read the returned object.
-                        TmpAnnotation = .SetDefaults(TmpAnnotation)
+                        TmpAnnotation = .SetDefaults(TmpAnnotation, True)
                         If TmpAnnotation.Shape = Annotation.AnnotationShapeEnum.Line Then
                             TmpAnnotation.LineShow = True
                         End If
@@ -442,7 +442,7 @@ Partial Friend Class Workspace_Form
                     globalToolTip.Hide()
                     ToolTipPropertiesShown = False
                 Else
-                    ChangeMenus()
+                    ChangeMenus(FORMMDI.PrimaryWindowActive)
 
                     FORMMenus.ts_Popupsi.ShowPopup(Cursor.Position)
                 End If
@@ -472,7 +472,7 @@ Partial Friend Class Workspace_Form
 
         ' The tee/wye worker below starts only when idle, because BackgroundWorker.RunWorkerAsync
         ' throws InvalidOperationException on a busy worker.
-        PrimaryWindowTools.ChangeMenus()
+        PrimaryWindowTools.ChangeMenus(FORMMDI.PrimaryWindowActive)
 
         'PIPE-598: For now, any selection actions on the diagram while the teeWye background worker is auto-orienting tee/wye junctions
         'will not reset these junctions to auto-orient. This bug will instead be addressed during pipe routing with an improved version of this function.
@@ -544,14 +544,14 @@ Partial Friend Class Workspace_Form
 
                     ' A rectangle within 5 units in either X or Y skips the test and keeps the
                     ' pipe. For example, StartPoint.X 100 and release X 103 count as too narrow.
-                    If StartPoint.X + 5 >= DiagramWS.AFTLastInput.DocPoint.X Then
-                        If StartPoint.X <= DiagramWS.AFTLastInput.DocPoint.X + 5 Then
+                    If StartPoint.X + 5 >= DiagramWS.LastInput.DocPoint.X Then
+                        If StartPoint.X <= DiagramWS.LastInput.DocPoint.X + 5 Then
                             ' Too narrow a rectangle- Avoid bug on very thin rectangle
                             Exit Select
                         End If
                     End If
-                    If StartPoint.Y + 5 >= DiagramWS.AFTLastInput.DocPoint.Y Then
-                        If StartPoint.Y <= DiagramWS.AFTLastInput.DocPoint.Y + 5 Then
+                    If StartPoint.Y + 5 >= DiagramWS.LastInput.DocPoint.Y Then
+                        If StartPoint.Y <= DiagramWS.LastInput.DocPoint.Y + 5 Then
                             ' Too narrow a rectangle- Avoid bug on very thin rectangle
                             Exit Select
                         End If
@@ -561,14 +561,14 @@ Partial Friend Class Workspace_Form
                     ' keeps only pipes wholly inside. Any other style keeps every pipe.
                     Select Case DiagramWS.SelectInRectangleStyle
 
-                        Case AFTDiagram.AFTSelectInRectangleStyleEnum.AFTSelectIfIntersects
-                            If SelPipe.PipeIntersectsRectangle(AFTDiagram.AFTGetRectangleFrom2Points(StartPoint, DiagramWS.AFTLastInput.DocPoint)) Then
+                        Case GoPickInRectangleStyle.SelectableOnlyIntersectsBounds
+                            If SelPipe.PipeIntersectsRectangle(AFTDiagram.AFTGetRectangleFrom2Points(StartPoint, DiagramWS.LastInput.DocPoint)) Then
                             Else
                                 Objects.Add(SelPipe)
                             End If
 
-                        Case AFTDiagram.AFTSelectInRectangleStyleEnum.AFTSelectIfContained
-                            If SelPipe.PipeIsInRectangle(AFTDiagram.AFTGetRectangleFrom2Points(StartPoint, DiagramWS.AFTLastInput.DocPoint)) Then
+                        Case GoPickInRectangleStyle.SelectableOnlyContained
+                            If SelPipe.PipeIsInRectangle(AFTDiagram.AFTGetRectangleFrom2Points(StartPoint, DiagramWS.LastInput.DocPoint)) Then
                             Else
                                 Objects.Add(SelPipe)
                             End If
@@ -667,7 +667,7 @@ Partial Friend Class Workspace_Form
         ' The lock state reflects whether any selected item is locked. Passing 0 marks that none
         ' is.
         If AnyLocked Then
-            PrimaryWindowTools.SetLockState()
+            PrimaryWindowTools.SetLockState(1)
         Else
             PrimaryWindowTools.SetLockState(0)
         End If

@@ -126,7 +126,7 @@ Partial Friend Class Workspace_Form
                 If JctObj(PipeB.UpstreamJctIndex).SpecificJunctionType.JctHasPipeValues Then
                     JctNumInPipe = JctObj(PipeB.UpstreamJctIndex).PipeConnectedAt(PipeB.Number)
                     If JctNumInPipe > 0 Then
-                        If JctObj(PipeB.UpstreamJctIndex).JctType = JctTypeEnum.cJTank Then
+                        If JctObj(PipeB.UpstreamJctIndex).JctType = JunctionTypeEnum.TANK Then
                             UpstreamJunctionElevUnits = JctObj(PipeB.UpstreamJctIndex).JTank.DepthUnits
                             UpstreamJctElevDiff = JctObj(PipeB.UpstreamJctIndex).JTank.PipeDepthElev(JctNumInPipe)
                             If JctObj(PipeB.UpstreamJctIndex).JTank.UsePipeElevation And
@@ -172,7 +172,7 @@ Partial Friend Class Workspace_Form
                         Kin = JctObj(DownstreamJunctionIndex).SpecificJunctionType.K_In(JctNumInPipe)
                         Kout = JctObj(DownstreamJunctionIndex).SpecificJunctionType.K_Out(JctNumInPipe)
 
-                        If JctObj(PipeB.DownstreamJctIndex).JctType = JctTypeEnum.cJTank Then
+                        If JctObj(PipeB.DownstreamJctIndex).JctType = JunctionTypeEnum.TANK Then
                             NameA = JctObj(PipeB.DownstreamJctIndex).JTank.DepthUnits
                             JctElevDiff = JctObj(PipeB.DownstreamJctIndex).JTank.PipeDepthElev(JctNumInPipe)
                             If JctObj(PipeB.DownstreamJctIndex).JTank.UsePipeElevation And UnitsExist(NameA) Then
@@ -356,7 +356,7 @@ Partial Friend Class Workspace_Form
                     JctObj(DownstreamJunctionIndex).SpecificJunctionType.K_In(JctNumInPipe) = Kin
                     JctObj(DownstreamJunctionIndex).SpecificJunctionType.K_Out(JctNumInPipe) = Kout
 
-                    If JctObj(DownstreamJunctionIndex).JctType = JctTypeEnum.cJTank Then
+                    If JctObj(DownstreamJunctionIndex).JctType = JunctionTypeEnum.TANK Then
                         JctObj(DownstreamJunctionIndex).JTank.PipeDepthElev(JctNumInPipe) = JctElevDiff
                     Else
                         JctObj(DownstreamJunctionIndex).SpecificJunctionType.ElevationDelta(JctNumInPipe) = JctElevDiff
@@ -666,6 +666,27 @@ Partial Friend Class Workspace_Form
             GoCurrentAnnotation = CType(obj, AFTView_Annotation)
             LoadAnnotationForm(GoCurrentAnnotation.AFTAnnotation, True)
         End If
+    End Sub
+
+    ' Opens the spec window of pipe PipeIndex, as a double-click on the pipe does. Button and
+    ' Shift are not used.
+    Friend Sub LIN_Pipe_DblClick(ByVal Button As Integer, ByVal Shift As Integer, ByVal PipeIndex As Integer)
+        If WorkspaceMode = workspaceModeEnum.workspaceModeRenumberWizard Or PopupFlag Then Exit Sub
+        WorkspaceJctIndex = 0
+        WorkspacePipeIndex = PipeIndex
+        OpenSpecWindow(0, 0, If(ViewerVersion, specwinUsageEnum.specwinUsageDataReview, specwinUsageEnum.specwinUsageNormal))
+    End Sub
+
+    ' Sets the DiagramWS cursor for the drawing modes: the open hand in pan mode (the closed hand
+    ' while MouseDown) and the cross in the pipe, junction and annotation drawing modes. In the
+    ' other modes the view keeps the cursor its tools choose.
+    Friend Sub setcursor(Optional ByVal MouseDown As Boolean = False)
+        Select Case WorkspaceMode
+            Case workspaceModeEnum.workspaceModePan
+                DiagramWS.Cursor = If(MouseDown, CursorHandGrab, CursorHandOpen)
+            Case workspaceModeEnum.workspaceModeDrawSinglePipe, workspaceModeEnum.workspaceModeDrawMultiplePipe, workspaceModeEnum.workspaceModeAnnotate, workspaceModeEnum.workspaceModeGraphAnnotate, workspaceModeEnum.workspaceModeDrawMultipleJunctions
+                DiagramWS.Cursor = Cursors.Cross
+        End Select
     End Sub
 
 

@@ -97,7 +97,7 @@ Partial Class Workspace_Form
                         ' select-all takes them all.
                         If AnnoCount <> ComponentData.AnnotationMgr.NumAnnotations Then
                             For ii = 1 To ComponentData.AnnotationMgr.NumAnnotations
-                                If TypeOf (ComponentData.AnnotationMgr(ii)) Is Graphics.Annotation And TypeOf (ComponentData.AnnotationMgr(ii)) IsNot Graphics.GraphAnnotation Then ComponentData.AnnotationMgr(ii).WorkspaceAllowSelect = False
+                                If TypeOf (ComponentData.AnnotationMgr(ii)) Is Annotation And TypeOf (ComponentData.AnnotationMgr(ii)) IsNot Graphics.GraphAnnotation Then ComponentData.AnnotationMgr(ii).WorkspaceAllowSelect = False
                             Next
                         End If
                     End If

@@ -78,6 +78,7 @@ Partial Friend Class Workspace_Form
     Private CursorRenumberPipe As Cursor 'ME.Cursor while Workspace is in Pipe Renumber mode)
     Friend CursorMove As Cursor
     Private CursorEmpty As Cursor 'ME.Cursor while not over an object
+    Private FirstDrag As Boolean 'True from mouse-down until the first drag move has been handled
     Private PipeAnchor2 As Integer 'Selected (highlighted) anchor2 of the current pipe
     Private OldDeltaX As Single 'Previous delta x for mouse-down/mouse-move/mouse-up events
     Private OldDeltaY As Single 'Previous delta y for mouse-down/mouse-move/mouse-up events

@@ -138,7 +138,7 @@ Partial Class Workspace_Form
 
             SelectedObjs.ClearAllSelections()
             SelectedObjs.AddSelectedJct(JctIndexFromTag(oldJct.Number))
-            Call BuildClipString(junctiontext)
+            Call BuildClipString(junctiontext, 0)
 
             With NewJct
                 Call JctChangeEffect(.JctIndex)
@@ -314,7 +314,7 @@ Partial Class Workspace_Form
         UserGuide.Add(New String() {LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Split Pipe:"), LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "SHIFT")})
         ' ToolboxData(1).ShowShortcutLabel is the one switch for every toolbox shortcut tooltip.
         If ToolboxData(1).ShowShortcutLabel = True Then
-            ttShow(ToHTMLTable(UserGuide, "1", "Cellpadding=""2"""), 215)
+            ttShow(ToHTMLTable(UserGuide, "1", "Cellpadding=""2""", ""), 215)
         End If
     End Sub
     Sub ttShow(ByVal tip As String, ByVal wdth As Integer)
@@ -348,7 +348,7 @@ Partial Class Workspace_Form
             UserGuide.Add(New String() {LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "New Vertex (if at endpoint)"), LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "SHIFT")})
         End If
         If ToolboxData(1).ShowShortcutLabel = True Then
-            ttShow(ToHTMLTable(UserGuide, "1", "Cellpadding=""2"""), 220)
+            ttShow(ToHTMLTable(UserGuide, "1", "Cellpadding=""2""", ""), 220)
         End If
 
     End Sub
@@ -371,7 +371,7 @@ Partial Class Workspace_Form
         End If
 
         If ToolboxData(1).ShowShortcutLabel = True Then
-            ttShow(ToHTMLTable(UserGuide, "1", "Cellpadding=""2"""), 200)
+            ttShow(ToHTMLTable(UserGuide, "1", "Cellpadding=""2""", ""), 200)
 
         End If
 

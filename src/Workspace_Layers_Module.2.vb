@@ -291,7 +291,7 @@ Partial Module Workspace_Layers_Module
         paramID = Math.Abs(paramID)
         Dim groupList As New List(Of OutputParameter)
         groupList.AddRange(Group)
-        Dim paramsInGroup = groupList.Where(Function(param) param.ParamID = paramID).Select(Function(param) param)
+        Dim paramsInGroup = groupList.Where(Function(param) param.ID = paramID).Select(Function(param) param)
         If paramsInGroup IsNot Nothing Then
             For Each param As OutputParameter In paramsInGroup
                 ' A negative display status, or a missing or "UNDEFINED" control name, marks
@@ -438,8 +438,8 @@ BlankOverrideForConstructor:
     Friend Sub UpdateAllLayerParametersOnUnitsysChange()
         ' The skip flags are recomputed from the current unit system and filter before any
         ' combination is updated.
-        SkipSIUnits = ComponentData.ParameterData.UnitSystem = Units_Mod.unitsystemEnum.unitsystemSI
-        SkipImpUnits = ComponentData.ParameterData.UnitSystem = Units_Mod.unitsystemEnum.unitsystemIP
+        SkipSIUnits = ComponentData.ParameterData.UnitSystem = Units_Mod.unitsystemEnum.unitsystemEnglish
+        SkipImpUnits = ComponentData.ParameterData.UnitSystem = Units_Mod.unitsystemEnum.unitsystemSI
         ' Uncommon units are skipped only when the filter is Common and no industries are
         ' selected.
         SkipUncommonUnits = ComponentData.ParameterData.UnitFilter = Units_Mod.unitcommonlevelEnum.unitcommonlevelCommon _

@@ -9,14 +9,14 @@ Partial Module Workspace_Layers_Module
         ' Unit types within a family are 1-based.
         For UnitTypeIndex As Integer = 1 To UnitTypeCount
             If UnitFamily(UnitFamilyNumber).UnitType(UnitTypeIndex).UnitSystem = unitsystemEnum.unitsystemSI And SkipSIUnits Then Continue For
-            If UnitFamily(UnitFamilyNumber).UnitType(UnitTypeIndex).UnitSystem = unitsystemEnum.unitsystemImperial And SkipImpUnits Then Continue For
+            If UnitFamily(UnitFamilyNumber).UnitType(UnitTypeIndex).UnitSystem = unitsystemEnum.unitsystemEnglish And SkipImpUnits Then Continue For
             If UnitFamily(UnitFamilyNumber).UnitType(UnitTypeIndex).CommonLevel <> unitcommonlevelEnum.unitcommonlevelCommon And SkipUncommonUnits Then Continue For
 
             ' The wanted unit is the family's entry for the current unit system. When UnitSystem
             ' is 0 and SIDefault is set, the SI entry is used instead. Otherwise the numeric
             ' UnitSystem is parsed into unitsystemEnum to index Units. If the matching type was
             ' skipped by the filters above, Param.Units stays as it was.
-            If UnitFamily(UnitFamilyNumber).UnitType(UnitTypeIndex).Name = UnitFamily(UnitFamilyNumber).Units(If(ParameterData.UnitSystem = 0 AndAlso ParameterData.SIDefault, unitsystemEnum.unitsystemSI, [Enum].Parse(GetType(unitsystemEnum), CStr(ParameterData.UnitSystem)))) Then
+            If UnitFamily(UnitFamilyNumber).UnitType(UnitTypeIndex).Name = UnitFamily(UnitFamilyNumber).DefaultUnits(If(ParameterData.UnitSystem = 0 AndAlso ParameterData.SIDefault, unitsystemEnum.unitsystemSI, [Enum].Parse(GetType(unitsystemEnum), CStr(ParameterData.UnitSystem)))) Then
                 Param.Units = UnitFamily(UnitFamilyNumber).UnitType(UnitTypeIndex).Name
                 Exit For
             End If

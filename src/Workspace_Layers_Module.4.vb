@@ -260,7 +260,7 @@ Partial Module Workspace_Layers_Module
         FORMMDI.WorkspaceLayers.FolderCollection.Clear()
     End Sub
 
-    Friend Function LayerInsert(NewName As String, Category As LayerCategoryEnum, IncludePipesAndJunctions As Boolean, isBase As Boolean, Optional InitializeConverted As Boolean = False, Optional InitializeObjsFromWS As Boolean = False, Optional SkipWSUpdate As Boolean = False, Optional LayerFromOutputControl As Boolean = False) As Workspace_Layers_DS.LayerRow
+    Friend Function LayerInsert(NewName As String, Category As LayerCategoryEnum, Optional IncludePipesAndJunctions As Boolean = False, Optional isBase As Boolean = False, Optional InitializeConverted As Boolean = False, Optional InitializeObjsFromWS As Boolean = False, Optional SkipWSUpdate As Boolean = False, Optional LayerFromOutputControl As Boolean = False) As Workspace_Layers_DS.LayerRow
 
         ' An empty or Nothing name inserts nothing and returns Nothing.
         If NewName > "" Then

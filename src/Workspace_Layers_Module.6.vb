@@ -34,7 +34,7 @@ Partial Module Workspace_Layers_Module
         ErrLocation = ""
 
         If Not ReadFromLTF Then
-            InitializeLayers()
+            InitializeLayers(True)
         End If
 
         Dim ImportFromExistingModel As Boolean = ReadFromExistingModel

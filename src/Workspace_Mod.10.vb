@@ -287,7 +287,7 @@ Partial Module Workspace_Mod
             End If
             With JctObj(JcInd)
                 NumPipes = .SetConnectedPipes(, False)
-                Call .IsJctDefined()
+                Call .IsJctDefined(False)
                 ' Cleared first so that only the closing branches below record a closer. The
                 ' recorded value is "J" plus the array index, not the junction number.
                 .JctClosedBy = ""
@@ -355,7 +355,7 @@ Partial Module Workspace_Mod
         ' The statuses set above are followed by a full status pass unless the caller turns it
         ' off.
         If DoModelStatus Then
-            Call SetModelStatus(, , True)
+            Call SetModelStatus(False, , True)
         End If
 
     End Sub

@@ -147,7 +147,7 @@ Partial Module Workspace_Mod
         ' ProcessClipStr is handed UndoString itself, so it is saved first and put back after,
         ' keeping the delete data for a later redo.
         ClipStr = FORMWorkspace.UndoString
-        ProcessClipStr(FORMWorkspace.UndoString, ErrorIndex, wrkspace, , , UndoRedoMgr.ActionSetTypeEnum.actionSetWkspcAdd)
+        ProcessClipStr(FORMWorkspace.UndoString, ErrorIndex, wrkspace, ProcessClipStrOffsetEnum.none, , UndoRedoMgr.ActionSetTypeEnum.actionSetWkspcAdd)
         FORMWorkspace.UndoString = ClipStr
         If ErrorIndex = -1 Then
             FORMWorkspace.UndoFlag = editEnum.EditNone

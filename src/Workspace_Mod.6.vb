@@ -134,7 +134,7 @@ Partial Module Workspace_Mod
             ' The check runs before any pipe is created, so a rejected paste adds no pipes.
             If NumPipesAdded + MaxPipeIndex > MaxAllowedPipes Then
                 tempstr = "This process cannot be performed because it will result in more than the maximum pipes on the Workspace (Max = " + ToSTR(MaxAllowedPipes) + ")."
-                ShowMessage(tempstr)
+                ShowMessage(tempstr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
 
@@ -151,7 +151,7 @@ Partial Module Workspace_Mod
                     PipeObj(MaxPipeIndex) = New Pipe_Cls
                     PipeObj(MaxPipeIndex).PipeIndex = MaxPipeIndex
                     PipeObj(MaxPipeIndex).ScenarioName = ScenarioMgr.CurrentPathName
-                    PipeObj(MaxPipeIndex).ParseData(tempstr, appNumberCurrent)
+                    PipeObj(MaxPipeIndex).ParseData(tempstr, appNumbers.appNumberCurrent)
                     PipeObj(MaxPipeIndex).Number = PipeObj(MaxPipeIndex).Number
                     ' For an undo-driven call the copied tag is kept unless the current scenario
                     ' already uses it, in which case the next free tag is taken. An ordinary paste
@@ -204,7 +204,7 @@ Partial Module Workspace_Mod
                 If NumJctsAdded + MaxJctIndex > MaxAllowedJcts Then
                     Cursor.Current = Cursors.Default
                     tempstr = "This process cannot be performed because it will result in more than the maximum junctions on the Workspace (Max = " + ToSTR(MaxAllowedJcts) + ")."
-                    ShowMessage(tempstr)
+                    ShowMessage(tempstr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
             Else
@@ -250,7 +250,7 @@ Partial Module Workspace_Mod
 
                     CreateJctObject(tempstr, MaxJctIndex, TempJctIndex, False, TempPipeIndex)
 
-                    JctObj(MaxJctIndex).ParseData(tempstr, False, appNumberCurrent)
+                    JctObj(MaxJctIndex).ParseData(tempstr, False, appNumbers.appNumberCurrent)
                     If FromUndoAction Then
                         If JctTagRegister.IsTagInCurrentScenario(JctObj(MaxJctIndex).Number) Then
                             JctObj(MaxJctIndex).UpdateTagOnly(JctTagRegister.FindNextTag)
@@ -298,11 +298,11 @@ Partial Module Workspace_Mod
                         If tempstr.StartsWith("G") Then
                             'this is a graph
                             Dim GraphAnno As GraphAnnotation = CType(ComponentData.AnnotationMgr.CreateNew(New Graphics.AFTView_GraphAnnotation), GraphAnnotation)
-                            GraphAnno.ParseData(tempstr, appNumberCurrent)
+                            GraphAnno.ParseData(tempstr, appNumbers.appNumberCurrent)
                             newObj = GraphAnno
                         Else
                             newObj = ComponentData.AnnotationMgr.CreateNew(New AFTView_Annotation)
-                            newObj.ParseData(tempstr, appNumberCurrent)
+                            newObj.ParseData(tempstr, appNumbers.appNumberCurrent)
                         End If
                         With newObj
                             .ID = 0  'so that it is not seen as an old object while loading.

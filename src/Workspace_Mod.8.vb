@@ -17,7 +17,7 @@ Partial Module Workspace_Mod
 
     Friend Sub ShowJctSpecForm(ByRef SourceForm As Integer,
                                 ByRef Cancel_Op As Boolean,
-                             Optional ByRef SpecWindowUsageFlag As specwinUsageEnum = specwinUsageNormal,
+                             Optional ByRef SpecWindowUsageFlag As specwinUsageEnum = specwinUsageEnum.specwinUsageNormal,
                              Optional ByRef LoadObjIndex As Integer = 0)
 
         Const JctWidth As Single = 32
@@ -230,7 +230,7 @@ Partial Module Workspace_Mod
         ' workspace junction selection is cleared.
         If Not String.IsNullOrEmpty(Message) Then
             Cursor.Current = Cursors.Default
-            ShowMessage(Message)
+            ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Cancel_Op = True
             FORMWorkspace.WorkspaceJctIndex = 0
         Else
@@ -274,8 +274,8 @@ Partial Module Workspace_Mod
             ' prepared form.
             JctForm.cSetupFormBeforeLoad()
             Select Case SpecWindowUsageFlag
-                Case specwinUsageNormal
-                Case specwinUsageCustomJctEdit
+                Case specwinUsageEnum.specwinUsageNormal
+                Case specwinUsageEnum.specwinUsageCustomJctEdit
                     JctForm.ShowCustomJctEdit(LoadObjIndex)
             End Select
             ' The number and name are captured before the dialog, so a change to either can be
@@ -290,7 +290,7 @@ Partial Module Workspace_Mod
             ' Only a normal edit re-runs SetEndElevationsToJcts on each connected pipe;
             ' custom-junction edits skip it. Slots whose pipe index is 0 are skipped.
             Select Case SpecWindowUsageFlag 
-                Case specwinUsageNormal
+                Case specwinUsageEnum.specwinUsageNormal
                     If JctIndex > 0 Then
                         NumPipes = JctObj(JctIndex).NumberOfPipes
                         For PipeNum = 1 To NumPipes
@@ -304,7 +304,7 @@ Partial Module Workspace_Mod
             JctObj(JctIndex).UpdateJctImageSize()
 
             If JctObj(JctIndex).Name <> JctName OrElse JctObj(JctIndex).Number <> JctNum Then ' name or tag changed; apply layer text parameters
-                LayerApplySelectedTextParameters(objtypeJct, -1)
+                LayerApplySelectedTextParameters(objtypesEnum.objtypeJct, -1)
             End If
 
             FORMWorkspace.OpeningSpecWindow = False
@@ -341,8 +341,8 @@ Partial Module Workspace_Mod
 
             ' A global edit always marks the model as not saved but keeps its output. Any other
             ' usage takes the saved state that the form reports.
-            If SpecWindowUsageFlag = specwinUsageGlobalEdit Then
-                ModelSavedFlag = modelNotSavedDoNotEraseOutput
+            If SpecWindowUsageFlag = specwinUsageEnum.specwinUsageGlobalEdit Then
+                ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedDoNotEraseOutput
             Else
                 ModelSavedFlag = JctForm.ModelSavedStateAfterClose
             End If
@@ -444,21 +444,21 @@ Partial Module Workspace_Mod
         SwitchAndDeleteLabel(jct)
 
         ' Groups are updated by both Number and index while the junction object still exists.
-        WkspGroups.UpdateGroupsOnPipeJctDelete(objtypeJct, JctObj(jct).Number, jct)
+        WkspGroups.UpdateGroupsOnPipeJctDelete(objtypesEnum.objtypeJct, JctObj(jct).Number, jct)
 
         SwitchAndDeleteImage(jct)
-        ' A morphing junction has its tag deleted without the extra True argument that an ordinary
+        ' A morphing junction has its tag deleted with MarkOnly False where an ordinary
         ' deletion passes.
         If MorphingJct Then
-            JctTagRegister.DeleteTag(JctObj(jct).Number, ScenarioMgr.CurrentPathName)
+            JctTagRegister.DeleteTag(JctObj(jct).Number, ScenarioMgr.CurrentPathName, False)
         Else
             JctTagRegister.DeleteTag(JctObj(jct).Number, ScenarioMgr.CurrentPathName, True)
         End If
         ' Scenario entries and child tags are keyed by junction Number in the current scenario and
         ' path.
         With ScenarioMgr
-            .Scenario(.CurrentNumber).RemoveScenarioJctPipe(objtypeJct, JctObj(jct).Number)
-            .RemoveChildrenTags(objtypeJct, .CurrentPathName, JctObj(jct).Number)
+            .Scenario(.CurrentNumber).RemoveScenarioJctPipe(objtypesEnum.objtypeJct, JctObj(jct).Number)
+            .RemoveChildrenTags(objtypesEnum.objtypeJct, .CurrentPathName, JctObj(jct).Number)
         End With
 
         With JctObj(jct)

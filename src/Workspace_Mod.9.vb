@@ -405,7 +405,7 @@ Partial Module Workspace_Mod
         Next
 
         ' SetModelStatus runs only when at least one valve, pump or sprayer was reset.
-        If HasControlValve Then SetModelStatus()
+        If HasControlValve Then SetModelStatus(False)
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -658,7 +658,7 @@ Partial Module Workspace_Mod
             End If
         Else ' regular ToolTip
             ' display pipe information in top
-            top = ToHTMLTable(FillPopupPipeData(pipe, PopUpConstants.popupSelectData), "1", "      style=""width:100%; border-collapse:collapse; border: 1px solid #DBDBDB"" Cellpadding=""4"" border=""0"" cellspacing=""0""  ", " style=""vertical-align: top; horizontal-align: center; border: 1px solid #DBDBDB"" ")
+            top = ToHTMLTable(FillPopupPipeData(pipe, PopUpConstants.popupSelectData, True), "1", "      style=""width:100%; border-collapse:collapse; border: 1px solid #DBDBDB"" Cellpadding=""4"" border=""0"" cellspacing=""0""  ", " style=""vertical-align: top; horizontal-align: center; border: 1px solid #DBDBDB"" ")
 
             ' display output information in bottom
             bottom = If(ShowOutput, ToHTMLTable(FillPipeOutputPopup(pipe, 2), "1", " style=""width:100%; border-collapse:collapse; border: 1px solid #DBDBDB"" Cellpadding=""4"" border=""0"" cellspacing=""0""  ", " style=""vertical-align: top; horizontal-align: center; top; border: 1px solid #DBDBDB"" "), "")
@@ -729,9 +729,9 @@ Partial Module Workspace_Mod
             End If
         Else
             ' display junction information 
-            propDefData = FillPopupJctData(jct, PopUpConstants.popupSelectData)
+            propDefData = FillPopupJctData(jct, PopUpConstants.popupSelectData, True)
             ' Property definitions are appended to the data table only when output is shown.
-            propDef = If(ShowOutput, FillJctPropertyDefPopup(jct), New List(Of String())())
+            propDef = If(ShowOutput, FillJctPropertyDefPopup(jct, True), New List(Of String())())
 
             ' display output in bottom
             propDefBottom = If(ShowOutput, ToHTMLTable(FillJctOutputPopup(jct), "1", " width=""100%"" style=""width:100%; border-collapse:collapse; border: 1px solid #DBDBDB"" Cellpadding=""4"" border=""0"" cellspacing=""0""  ", " style=""vertical-align: top; horizontal-align: center; border: 1px solid #DBDBDB"" "), "")

@@ -165,7 +165,7 @@ Partial Module Workspace_Mod
                 End If
             End If
         Else
-            If ShowMessages Then ShowMessage("This junction cannot be morphed because dependent child scenarios exist.", , MessageBoxIcon.Exclamation)
+            If ShowMessages Then ShowMessage("This junction cannot be morphed because dependent child scenarios exist.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
 
         Return Result
