@@ -21,7 +21,7 @@ Partial Class AS_Fluid_GasUC
     End Sub
 #End Region
 
-    Dim FluidData As AnalysisSetup.FluidPropertiesData
+    Friend FluidData As AnalysisSetup.FluidPropertiesData
 
     Friend Sub New(FluidDataIn As AnalysisSetup.FluidPropertiesData)
 

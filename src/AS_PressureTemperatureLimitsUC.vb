@@ -258,8 +258,8 @@ Public Class AS_PressureTemperatureLimitsUC
             End If
         End If
 
-        Junction_Mod.CheckSpecWinPressure(TXT_MaximumPressureLimit, CMB_PressureLimitUnits, "Max Pressure Limit", ErrorFound2)
-        Junction_Mod.CheckSpecWinPressure(TXT_MinimumPressureLimit, CMB_PressureLimitUnits, "Min Pressure Limit", ErrorFound2)
+        Junction_Mod.CheckSpecWinPressure(TXT_MaximumPressureLimit, CMB_PressureLimitUnits, "Max Pressure Limit", ErrorFound2, True)
+        Junction_Mod.CheckSpecWinPressure(TXT_MinimumPressureLimit, CMB_PressureLimitUnits, "Min Pressure Limit", ErrorFound2, True)
 
         Return ErrorFound2
     End Function

@@ -119,14 +119,14 @@ Partial Public Class AS_ThermalLinkUC
                     ' RowData holds the existing link ID for a row. A value of 0 marks a row
                     ' without an ID, and such a row gets a fresh one.
                     If tagTest = 0 Then
-                        HXLinkManager.Item(LinkID).LinkID = HXLinkManager.GetLinkIDToUse
+                        HXLinkManager.HeatExchangerLinkObj(LinkID).LinkID = HXLinkManager.GetLinkIDToUse
                     Else
-                        HXLinkManager.Item(LinkID).LinkID = tagTest
+                        HXLinkManager.HeatExchangerLinkObj(LinkID).LinkID = tagTest
                     End If
-                    HXLinkManager.Item(LinkID).FathomJctName = .TextMatrix(RowIndex, grdVarColEnum.grdVarColObjTag)
-                    HXLinkManager.Item(LinkID).ArrowJctName = .TextMatrix(RowIndex, grdVarColEnum.grdVarColObjLinkTag)
+                    HXLinkManager.HeatExchangerLinkObj(LinkID).FathomJctName = .TextMatrix(RowIndex, grdVarColEnum.grdVarColObjTag)
+                    HXLinkManager.HeatExchangerLinkObj(LinkID).ArrowJctName = .TextMatrix(RowIndex, grdVarColEnum.grdVarColObjLinkTag)
 
-                    With HXLinkManager.Item(LinkID)
+                    With HXLinkManager.HeatExchangerLinkObj(LinkID)
                         ' The tag is the number after the first character, up to the first space.
                         ' Examples: "J12 Pump" gives 12, "J12" gives 12, and "None" or "" gives
                         ' -1. If that part is not numeric, CInt throws.
@@ -159,10 +159,10 @@ Partial Public Class AS_ThermalLinkUC
             Try
                 ' A link is valid only when neither link column (1 or 2) carries an explanation.
                 For i As Integer = 1 To GRD_Links.Rows - 1
-                    .Item(i).isLinkValid = True
+                    .HeatExchangerLinkObj(i).isLinkValid = True
                     For ii As Integer = 1 To 2
                         If gridUndefinedExplanations(i, ii) <> "" Then
-                            .Item(i).isLinkValid = False
+                            .HeatExchangerLinkObj(i).isLinkValid = False
                         End If
                     Next
                 Next

@@ -471,13 +471,13 @@ Friend Class ActionSet
 				AnnotationIndex = pipeTag
                 ' Index above NumAnnotations skips the update but still records the inverse.
                 If ComponentData.AnnotationMgr.NumAnnotations >= AnnotationIndex Then
-                    ComponentData.AnnotationMgr.Item(AnnotationIndex).GoAnnotation.Location = NewBeginLocations(0)
-                    ComponentData.AnnotationMgr.Item(AnnotationIndex).GoAnnotation.Size = AnnotationNewSize
-                    ComponentData.AnnotationMgr.Item(AnnotationIndex).LineX1 = LineXY1New(0).X
-                    ComponentData.AnnotationMgr.Item(AnnotationIndex).LineY1 = LineXY1New(0).Y
-                    ComponentData.AnnotationMgr.Item(AnnotationIndex).LineX2 = LineXY1New(1).X
-                    ComponentData.AnnotationMgr.Item(AnnotationIndex).LineY2 = LineXY1New(1).Y
-                    If ComponentData.AnnotationMgr.Item(AnnotationIndex).Selected Then
+                    ComponentData.AnnotationMgr.Annotation(AnnotationIndex).GoAnnotation.Location = NewBeginLocations(0)
+                    ComponentData.AnnotationMgr.Annotation(AnnotationIndex).GoAnnotation.Size = AnnotationNewSize
+                    ComponentData.AnnotationMgr.Annotation(AnnotationIndex).LineX1 = LineXY1New(0).X
+                    ComponentData.AnnotationMgr.Annotation(AnnotationIndex).LineY1 = LineXY1New(0).Y
+                    ComponentData.AnnotationMgr.Annotation(AnnotationIndex).LineX2 = LineXY1New(1).X
+                    ComponentData.AnnotationMgr.Annotation(AnnotationIndex).LineY2 = LineXY1New(1).Y
+                    If ComponentData.AnnotationMgr.Annotation(AnnotationIndex).Selected Then
                         GlobalDeclarations.SelectedObjs.AnnotationBeginMove(AnnotationIndex)
                     End If
                 End If
@@ -594,7 +594,7 @@ Friend Class ActionSet
                 ' Annotations are matched by ID rather than index. If nothing matches, nothing is
                 ' deleted.
                 For dloop As Integer = 1 To ComponentData.AnnotationMgr.NumAnnotations
-                    If ComponentData.AnnotationMgr.Item(dloop).ID = entityTag Then
+                    If ComponentData.AnnotationMgr.Annotation(dloop).ID = entityTag Then
 						GlobalDeclarations.SelectedObjs.AddSelectedAnnotation(dloop)
                         Workspace_Mod.WorkspaceDelete(False, True, ActionSetType, False, True, True)
                         Exit For

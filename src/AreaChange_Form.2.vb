@@ -369,6 +369,8 @@ Partial Friend Class AreaChange_Form
         End With
     End Sub
 
+    Private FinishedLoadingData As Boolean
+
     Private Sub LoadDataFromCustomObj(ByRef CustomIndex As Integer)
         'LOADS DATA FROM A CUSTOM AREA CHANGE INTO THE FORM AREA CHANGE OBJECT
 

@@ -116,8 +116,8 @@ Partial Friend Class AssignedPressure_Form
                 Select Case i
                     Case fgrTransientPage.fgrFirstTransientPage
                         'First transient
-                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .RawData(i).NumDataPoints, 1, True)
-                        With .RawData(i)
+                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .TransientData(i).NumDataPoints, 1, True)
+                        With .TransientData(i)
                             For Ndx = 1 To .NumDataPoints
                                 ' X values stored in other units are converted to the preferred
                                 ' length units for display. For example, a factor of 2 shows a
@@ -144,9 +144,9 @@ Partial Friend Class AssignedPressure_Form
                         SetCheckBox(CHK_RepeatTransient_FirstTransient, .RepeatTransient(i))
                     Case fgrTransientPage.fgrSecondTransientPage
                         'Second transient
-                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, .RawData(i).NumDataPoints, 1, True)
+                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, .TransientData(i).NumDataPoints, 1, True)
 
-                        With .RawData(i)
+                        With .TransientData(i)
                             For Ndx = 1 To .NumDataPoints
                                 If ComponentData.ParameterData.PreferredUnits(fgrParamNo.fgrParamXLength) = .XUnits Then
                                     GRD_TransientData_SecondTransient.set_TextMatrix(Ndx, 1, ToSTR(.XValue(Ndx)))

@@ -36,17 +36,17 @@ Partial Friend Class Bend_Form
 
             'Bend Type
             If OPT_Type_Smooth.Checked Then
-                .ElbowType = bendTypeEnum.bendTypeSmooth
+                .ElbowType = elbowTypeEnum.elbowTypeSmooth
             ElseIf OPT_Type_Standard.Checked Then
-                .ElbowType = bendTypeEnum.bendTypeStandard
+                .ElbowType = elbowTypeEnum.elbowTypeStandard
             ElseIf OPT_Type_Mitre.Checked Then
-                .ElbowType = bendTypeEnum.bendTypeMitre
+                .ElbowType = elbowTypeEnum.elbowTypeMitre
             ElseIf OPT_Type_User.Checked Then
-                .ElbowType = bendTypeEnum.bendTypeUser
+                .ElbowType = elbowTypeEnum.elbowTypeUserSpecified
             ElseIf OPT_Type_3K.Checked Then
-                .ElbowType = bendTypeEnum.bendTypeDarby3K
+                .ElbowType = elbowTypeEnum.elbowType3K
             ElseIf OPT_Type_EquivLength.Checked Then
-                .ElbowType = bendTypeEnum.bendTypeEquivLength
+                .ElbowType = elbowTypeEnum.elbowTypeEquivLength
             End If
 
             'Angle of Bend
@@ -61,7 +61,7 @@ Partial Friend Class Bend_Form
             If Not String.IsNullOrEmpty(TXT_R_D.Text) Then
                 .R_D = CSingle(TXT_R_D.Text, False, False)
             Else
-                If .ElbowType = bendTypeEnum.bendTypeSmooth Then
+                If .ElbowType = elbowTypeEnum.elbowTypeSmooth Then
                     .R_D = 0
                 Else
                     .R_D = -1
@@ -71,7 +71,7 @@ Partial Friend Class Bend_Form
             ' Reset first so that only the equivalent-length branch below can leave units on the
             ' junction.
             .EquivLengthUnits = "None"
-            If .ElbowType = bendTypeEnum.bendTypeDarby3K Then
+            If .ElbowType = elbowTypeEnum.elbowType3K Then
                 .Darby3KLossType = CMB_3K.RENVEVIAListSelectedValue()
 
                 ' The three user 3-K coefficients are kept only for the user K-total loss type.
@@ -95,7 +95,7 @@ Partial Friend Class Bend_Form
 
             Else
 
-                If .ElbowType = bendTypeEnum.bendTypeEquivLength Then
+                If .ElbowType = elbowTypeEnum.elbowTypeEquivLength Then
                     .EquivLengthLossType = CMB_EquivalentLength.RENVEVIAListSelectedValue()
                     If CMB_EquivLengthUnits.SelectedIndex <> -1 Then
                         .EquivLengthUnits = CMB_EquivLengthUnits.Text
@@ -120,7 +120,7 @@ Partial Friend Class Bend_Form
                     ' A smooth bend with 0.5 <= R/D < 1 stores -2 whatever is in the loss box. For
                     ' example, R/D 0.75 gives -2. This matches the "func(Re)" shown by
                     ' UpdateLossValue. R/D below 0.5 falls through to the box or to -1.
-                    If .ElbowType = bendTypeEnum.bendTypeSmooth And .R_D < 1 And .R_D >= 0.5 Then
+                    If .ElbowType = elbowTypeEnum.elbowTypeSmooth And .R_D < 1 And .R_D >= 0.5 Then
                         .LossValueUser = -2 'smooth bend interpolation between 0.5 and 1
                     ElseIf Not String.IsNullOrEmpty(TXT_Loss.Text) Then
                         .LossValueUser = CSingle(TXT_Loss.Text, False, False)

@@ -167,8 +167,8 @@ Partial Friend Class Branch_Form
                 'load grids
                 Select Case CurrCol
                     Case 0
-                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .Transient(CurrCol).NumDataPoints, 1, True)
-                        With .Transient(CurrCol)
+                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .TransientData(CurrCol).NumDataPoints, 1, True)
+                        With .TransientData(CurrCol)
                             For i = 1 To .NumDataPoints
                                 ' Times are shown in the preferred units of category 24. When the
                                 ' stored units differ, each value is multiplied by the conversion
@@ -193,8 +193,8 @@ Partial Friend Class Branch_Form
                         SetCheckBox(Ck, .RepeatTransient(CurrCol))
                         CHK_RepeatTransient_FirstTransient = Ck
                     Case 1
-                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, .Transient(CurrCol).NumDataPoints, 1, True)
-                        With .Transient(CurrCol)
+                        CommonControls.ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, .TransientData(CurrCol).NumDataPoints, 1, True)
+                        With .TransientData(CurrCol)
                             For i = 1 To .NumDataPoints
                                 If ComponentData.ParameterData.PreferredUnits(24) = .XUnits Then
                                     GRD_TransientData_SecondTransient.set_TextMatrix(i, 1, ToSTR(.XValue(i)))

@@ -211,7 +211,7 @@ Partial Friend Class CheckValve_Form
         Else
             'If the raw data file was changed, but it did not point to an initially empty table,
             'then it has the potential to be orphaned.
-            If FormJctObj.RawDataFileName <> JctObj.Item(CurrentJctIndex).RawDataFileName And Not EmptyString(FormJctObj.RawDataFileName) Then
+            If FormJctObj.RawDataFileName <> JctObj(CurrentJctIndex).RawDataFileName And Not EmptyString(FormJctObj.RawDataFileName) Then
                 TempRawDataOverwrite = ComponentData.overwriteCode.ChangeRef
             End If
         End If

@@ -1223,7 +1223,7 @@ ErrHandler:
 	''' <param name="MaxValue">The largest of the values in the array is returned in this parameter.</param>
 	''' <param name="MinValue">The smallest of the values in the array is returned in this parameter.</param>
 	''' <remarks></remarks>
-	Friend Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Double, ByRef ArraySize, ByRef MaxValue, ByRef MinValue)
+	Friend Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Double, ByRef ArraySize As Object, ByRef MaxValue As Object, ByRef MinValue As Object)
 		'---- this subroutine sets the max and min values of an array
 		Dim LoopIndex As Integer
 		Dim SpFlag As Double
@@ -1260,7 +1260,7 @@ ErrHandler:
 	''' <param name="MaxValue">The largest of the values in the array is returned in this parameter.</param>
 	''' <param name="MinValue">The smallest of the values in the array is returned in this parameter.</param>
 	''' <remarks></remarks>
-	Friend Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Single, ByRef ArraySize, ByRef MaxValue, ByRef MinValue)
+	Friend Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Single, ByRef ArraySize As Object, ByRef MaxValue As Object, ByRef MinValue As Object)
 		'---- this subroutine sets the max and min values of an array
 		Dim LoopIndex As Integer
 		Dim SpFlag As Single
@@ -1294,7 +1294,7 @@ ErrHandler:
 	''' <param name="MaxValue">The largest of the values in the array is returned in this parameter.</param>
 	''' <param name="MinValue">The smallest of the values in the array is returned in this parameter.</param>
 	''' <remarks></remarks>
-	Friend Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Double, ByRef ArraySize, ByRef MaxValue, ByRef MinValue)
+	Friend Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Double, ByRef ArraySize As Object, ByRef MaxValue As Object, ByRef MinValue As Object)
 		'---- this subroutine sets the max and min values of an array
 		Dim LoopIndex As Integer
 		Dim SpFlag As Double
@@ -1329,7 +1329,7 @@ ErrHandler:
 	''' <param name="MaxValue">The largest of the values in the array is returned in this parameter.</param>
 	''' <param name="MinValue">The smallest of the values in the array is returned in this parameter.</param>
 	''' <remarks></remarks>
-	Friend Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Single, ByRef ArraySize, ByRef MaxValue, ByRef MinValue)
+	Friend Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Single, ByRef ArraySize As Object, ByRef MaxValue As Object, ByRef MinValue As Object)
 		'---- this subroutine sets the max and min values of an array
 		Dim LoopIndex As Integer
 		Dim SpFlag As Single
@@ -1722,7 +1722,7 @@ ErrHandler:
 	''' <param name="MaxMinIndex"></param>
 	''' <returns></returns>
 	''' <remarks></remarks>
-	Friend Function MaxMinSet(ByRef ItemsInSet() As Single, ByRef maxMinFlag As MaxMinEnum, ByRef MaxMinIndex) As Single
+	Friend Function MaxMinSet(ByRef ItemsInSet() As Single, ByRef maxMinFlag As MaxMinEnum, ByRef MaxMinIndex As Object) As Single
 		' Scans from index 1, skipping element 0. MaxMinIndex is only written when a value beats
 		' the sentinel, so with a single element it keeps its incoming value. Ties keep the first
 		' index.
@@ -1757,7 +1757,7 @@ ErrHandler:
 	''' <param name="MaxMinIndex"></param>
 	''' <returns></returns>
 	''' <remarks></remarks>
-	Friend Function MaxMinSet(ByRef ItemsInSet() As Double, ByRef maxMinFlag As MaxMinEnum, ByRef MaxMinIndex) As Double
+	Friend Function MaxMinSet(ByRef ItemsInSet() As Double, ByRef maxMinFlag As MaxMinEnum, ByRef MaxMinIndex As Object) As Double
 		' Double version, with the same index-0 skip and tie rule.
 		Dim Indexer As Integer
 		Dim CurrentMaxMinValue As Double
@@ -2698,7 +2698,7 @@ ExitFunction:
 	''' <param name="YValue"></param>
 	''' <returns></returns>
 	''' <remarks></remarks>
-	Friend Function FindPolynomialRoot(ByRef LocalConstants() As Single, ByRef YValue) As Double
+	Friend Function FindPolynomialRoot(ByRef LocalConstants() As Single, ByRef YValue As Object) As Double
 		' Solves sum LocalConstants(k)*x^k = YValue for k = 0..4 with plain Newton steps from x =
 		' 0, so LocalConstants needs indexes 0 to 4. X is folded to its absolute value after each
 		' step, which keeps the search on x >= 0. The last X is returned even if 500 iterations
@@ -3210,7 +3210,7 @@ ErrHandler:
 	''' <param name="TreatZeroAsPositive">Boolean value option where zero is the value. Including zero.</param>
 	''' <returns>The sign of a value as either +1 or -1.</returns>
 	''' <remarks></remarks>
-	Friend Function Sign(ByRef DataValue, Optional ByRef TreatZeroAsPositive As Boolean = True) As Integer
+	Friend Function Sign(ByRef DataValue As Object, Optional ByRef TreatZeroAsPositive As Boolean = True) As Integer
 		Dim Value As Object
 
 		Value = DataValue

@@ -1017,7 +1017,7 @@ RoutineError:
     ''' <param name="IconType"></param>
     ''' <param name="Sender">Which Form is calling this call? Set this to "Me"</param>
     ''' <returns>Dialog Result based on user action (for Yes/No decisions, etc.)</returns>
-    Friend Function ShowMessage(ByRef msg As String, ByVal ButtonType As MessageBoxButtons, ByVal IconType As MessageBoxIcon, Optional ByRef Sender As Object = Nothing, Optional HelpEnum As HelpSource.HelpEnum = -1, Optional DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1, Optional TitleText As String = Nothing, Optional MsgOptions As MessageBoxOptions = Nothing) As System.Windows.Forms.DialogResult
+    Friend Function ShowMessage(ByRef msg As String, Optional ByVal ButtonType As MessageBoxButtons = MessageBoxButtons.OK, Optional ByVal IconType As MessageBoxIcon = MessageBoxIcon.None, Optional ByRef Sender As Object = Nothing, Optional HelpEnum As HelpSource.HelpEnum = -1, Optional DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1, Optional TitleText As String = Nothing, Optional MsgOptions As MessageBoxOptions = Nothing) As System.Windows.Forms.DialogResult
         Dim Result As DialogResult
         Dim ShowMessageForm As Form = SwitchIncomingObjectToForm(Sender)
         ' The lambda captures HelpEnum, so the handler opens the topic for this message only.
@@ -1069,7 +1069,7 @@ RoutineError:
     ''' <summary>
     ''' This overload has no MsgOptions, so it always shows the dialog owned by the sender's form.
     ''' </summary>
-    Friend Function ShowMessage(ByRef msg As System.Text.StringBuilder, ByVal ButtonType As MessageBoxButtons, ByVal IconType As MessageBoxIcon, Optional ByRef Sender As Object = Nothing, Optional HelpEnum As HelpSource.HelpEnum = -1, Optional DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1, Optional TitleText As String = Nothing) As DialogResult
+    Friend Function ShowMessage(ByRef msg As System.Text.StringBuilder, Optional ByVal ButtonType As MessageBoxButtons = MessageBoxButtons.OK, Optional ByVal IconType As MessageBoxIcon = MessageBoxIcon.None, Optional ByRef Sender As Object = Nothing, Optional HelpEnum As HelpSource.HelpEnum = -1, Optional DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1, Optional TitleText As String = Nothing) As DialogResult
         'overload for ShowMessage that accepts a stringbuilder string
 
         Return ShowMessage(msg.ToString, ButtonType, IconType, Sender, HelpEnum, DefaultButton, TitleText)

@@ -2,7 +2,7 @@ Partial Class DBCreate_Cost_Form
     Inherits System.Windows.Forms.Form
 
     Private CostDBIcons As New System.Windows.Forms.ImageList()
-    Private LoadCostLib As String = ""
+    Friend LoadCostLib As String = ""
     Private MaterialCostHeaders(3)() As String
     Private MaterialCostCategories() As String = {"Material Name", "Size", "Type", "Material", "Installation", "Maintenance"}
     Private JunctionCostHeaders(2)() As String

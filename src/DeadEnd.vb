@@ -116,7 +116,7 @@ Class DeadEnd
 						Select Case ChangeOptVar
 							' SizedOptimization is not among the accepted values, so it cannot be
 							' set through this call.
-							Case OptimizeFlags.NoOptimization, CostReportOnlyOptimization, CostMinimizationOptimization
+							Case OptimizeFlags.NoOptimization, optlevelEnum.optlevelCostReportOnly, optlevelEnum.optlevelCostInObjective
 								OptimizeFlag = ChangeOptVar
 							Case Else
 								ChangeErrorStatus = ChangeObjErrorEnum.chngerrParamValueInvalid
@@ -282,9 +282,9 @@ Class DeadEnd
 			Case jctdeadendlistItems.jctdeadendlistOptFlag
 				If mvarOptimizeFlag = SizedOptimization Then
 					ClipSB.Append(vbTab & "Sized")
-				ElseIf mvarOptimizeFlag = CostMinimizationOptimization Then 
+				ElseIf mvarOptimizeFlag = optlevelEnum.optlevelCostInObjective Then 
 					ClipSB.Append(vbTab & "Cost in Sizing")
-				ElseIf mvarOptimizeFlag = CostReportOnlyOptimization Then 
+				ElseIf mvarOptimizeFlag = optlevelEnum.optlevelCostReportOnly Then 
 					ClipSB.Append(vbTab & "Cost Report Only")
 				Else
 					ClipSB.Append(vbTab & "None")
@@ -297,9 +297,9 @@ Class DeadEnd
 			Case jctdeadendlistItems.jctdeadendlistOptFlag
 				If mvarOptimizeFlag = SizedOptimization Then
 					GetMDParameterValue = "Sized"
-				ElseIf mvarOptimizeFlag = CostMinimizationOptimization Then 
+				ElseIf mvarOptimizeFlag = optlevelEnum.optlevelCostInObjective Then 
 					GetMDParameterValue = "Cost in Sizing"
-				ElseIf mvarOptimizeFlag = CostReportOnlyOptimization Then 
+				ElseIf mvarOptimizeFlag = optlevelEnum.optlevelCostReportOnly Then 
 					GetMDParameterValue = "Cost Report Only"
 				Else
 					GetMDParameterValue = "None"
@@ -495,10 +495,10 @@ Class DeadEnd
 		' added.
 		If IsAutomatedSizingUsedAny() Then
 			Select Case mvarOptimizeFlag
-				Case CostMinimizationOptimization, CostReportOnlyOptimization
+				Case optlevelEnum.optlevelCostInObjective, optlevelEnum.optlevelCostReportOnly
 					i = i + 1
 					Option1Array(i) = jctdeadendlistItems.jctdeadendlistOptFlag
-					If mvarOptimizeFlag = CostMinimizationOptimization Then
+					If mvarOptimizeFlag = optlevelEnum.optlevelCostInObjective Then
 						JctTypePopUpStrings(i) = "Sizing Level= Cost Used in Sizing"
 					Else
 						JctTypePopUpStrings(i) = "Sizing Level= Cost Report Only"
@@ -514,7 +514,7 @@ Class DeadEnd
 			End Select
 		ElseIf ShowFullCostInfo = True Then 
 			Select Case mvarOptimizeFlag
-				Case CostReportOnlyOptimization
+				Case optlevelEnum.optlevelCostReportOnly
 					i = i + 1
 					Option1Array(i) = jctdeadendlistItems.jctdeadendlistOptFlag
 					JctTypePopUpStrings(i) = "Cost Report= Included"
@@ -541,7 +541,7 @@ Class DeadEnd
 		
 		' Sizing data is copied only from another dead end. Any other junction type leaves this
 		' one unchanged.
-		If OtherJct.JctType = ENUM_DEADEND Then
+		If OtherJct.JctType = JunctionTypeEnum.DEAD_END Then
 			CopyOptimizationData(OtherJct.JDeadEnd)
 		End If
 	End Sub
@@ -659,7 +659,7 @@ Class DeadEnd
 	End Sub
 	
 	Private Sub Class_Initialize_Renamed()
-		JctTypeName = JunctionTypeText(ENUM_DEADEND)
+		JctTypeName = JunctionTypeText(JunctionTypeEnum.DEAD_END)
 		mvarMaxNumPipes = 1
 		mvarNumMDParameters = 0
 		JctTypeVerNum = 8
@@ -736,8 +736,8 @@ Class DeadEnd
 		If IsAutomatedSizingUsedAny() Then
 			OptimizeFlag = AddCheckBoxGridHeaderSection(GEGrid, "Sizing", 0, 0, False, False)
 			Select Case mvarOptimizeFlag
-				Case CostMinimizationOptimization, CostReportOnlyOptimization
-					If mvarOptimizeFlag = CostMinimizationOptimization Then
+				Case optlevelEnum.optlevelCostInObjective, optlevelEnum.optlevelCostReportOnly
+					If mvarOptimizeFlag = optlevelEnum.optlevelCostInObjective Then
 						OptimizeFlag = AddCheckBoxGridRow(GEGrid, "Sizing Level", "Cost Used in Sizing", 0, jctdeadendlistItems.jctdeadendlistOptFlag, "", False, "")
 					Else
 						OptimizeFlag = AddCheckBoxGridRow(GEGrid, "Sizing Level", "Cost Report Only", 0, jctdeadendlistItems.jctdeadendlistOptFlag, "", False, "")
@@ -750,7 +750,7 @@ Class DeadEnd
 		ElseIf ShowFullCostInfo = True Then 
 			OptimizeFlag = AddCheckBoxGridHeaderSection(GEGrid, "Cost", 0, 0, False, False)
 			Select Case mvarOptimizeFlag
-				Case CostReportOnlyOptimization
+				Case optlevelEnum.optlevelCostReportOnly
 					OptimizeFlag = AddCheckBoxGridRow(GEGrid, "Cost Report", "Included", 0, jctdeadendlistItems.jctdeadendlistOptFlag, "", False, "")
 				Case Else
 					OptimizeFlag = AddCheckBoxGridRow(GEGrid, "Cost Report", "Not Included", 0, jctdeadendlistItems.jctdeadendlistOptFlag, "", False, "")

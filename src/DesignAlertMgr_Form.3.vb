@@ -339,7 +339,7 @@ Partial Friend Class DesignAlertMgr_Form
         NumPrevItems = LST_ShowPipesJcts.RENVEVIAList.Count
         ' Save the checked items before the reload replaces the list, then recheck them after.
         CheckedPipes = SaveCheckedItemsInList(LST_ShowPipesJcts)
-        Call LoadPipesIntoList(LST_ShowPipesJcts)
+        Call LoadPipesIntoList(LST_ShowPipesJcts, False)
         Call SelectItemsInListfromListOfAFTITems(LST_ShowPipesJcts, CheckedPipes)
         LST_ShowPipesJcts.SelectedIndex = -1
         UpdateObjTotalLabel()
@@ -365,7 +365,7 @@ Partial Friend Class DesignAlertMgr_Form
         Dim CheckedPipes As List(Of AFTListItem)
         NumPrevItems = LST_ShowPipesJcts.RENVEVIAList.Count
         CheckedPipes = SaveCheckedItemsInList(LST_ShowPipesJcts)
-        Call LoadJctsIntoList(LST_ShowPipesJcts, JType)
+        Call LoadJctsIntoList(LST_ShowPipesJcts, JType, False)
         Call SelectItemsInListfromListOfAFTITems(LST_ShowPipesJcts, CheckedPipes)
         LST_ShowPipesJcts.SelectedIndex = -1
         UpdateObjTotalLabel()

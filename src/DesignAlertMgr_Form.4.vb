@@ -50,13 +50,13 @@ Partial Friend Class DesignAlertMgr_Form
             Case objtypesEnum.objtypePipe
                 ListObjType = objtypesEnum.objtypePipe
 
-                LoadPipesIntoList(LST_ShowPipesJcts)
+                LoadPipesIntoList(LST_ShowPipesJcts, False)
                 FRA_ShowPipes.Text = "Pipes in Design Alert"
 
             Case objtypesEnum.objtypeJct
                 ListObjType = objtypesEnum.objtypeJct
 
-                LoadJctsIntoList(LST_ShowPipesJcts, 0, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 0, False, , , , True)
                 FRA_ShowPipes.Text = "Junctions in Design Alert"
 
             Case objtypesEnum.objtypePumpSummary
@@ -69,11 +69,11 @@ Partial Friend Class DesignAlertMgr_Form
                 ListObjType = objtypesEnum.objtypeValveSummary
 
                 ' Valves span five junction type numbers, all loaded into the same list.
-                LoadJctsIntoList(LST_ShowPipesJcts, 8, , , , , True, True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 8, False, , , , True, True)
                 LoadJctsIntoList(LST_ShowPipesJcts, 9, False, , , , , True)
-                LoadJctsIntoList(LST_ShowPipesJcts, 10, , , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 10, False, , , , , True)
                 LoadJctsIntoList(LST_ShowPipesJcts, 21, False, , , , , True)
-                LoadJctsIntoList(LST_ShowPipesJcts, 27, , , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 27, False, , , , , True)
                 FRA_ShowPipes.Text = "Valves in Design Alert"
 
             Case objtypesEnum.objtypeHexSummary
@@ -85,7 +85,7 @@ Partial Friend Class DesignAlertMgr_Form
             Case objtypesEnum.objtypeTankSummary
                 ListObjType = objtypesEnum.objtypeTankSummary
 
-                LoadJctsIntoList(LST_ShowPipesJcts, 2, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 2, False, , , , True)
                 FRA_ShowPipes.Text = "Reservoirs in Design Alert"
 
             Case objtypesEnum.objtypeCostReport
@@ -185,31 +185,31 @@ Partial Friend Class DesignAlertMgr_Form
 
         Select Case LocalObjType
             Case objtypesEnum.objtypePipe
-                LoadPipesIntoList(LST_ShowPipesJcts)
+                LoadPipesIntoList(LST_ShowPipesJcts, False)
                 FRA_ShowPipes.Text = "Pipes in Design Alert"
 
             Case objtypesEnum.objtypeJct
-                LoadJctsIntoList(LST_ShowPipesJcts, 0, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 0, False, , , , True)
                 FRA_ShowPipes.Text = "Junctions in Design Alert"
 
             Case objtypesEnum.objtypePumpSummary
-                LoadJctsIntoList(LST_ShowPipesJcts, 17, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 17, False, , , , True)
                 FRA_ShowPipes.Text = "Pumps in Design Alert"
 
             Case objtypesEnum.objtypeValveSummary
-                LoadJctsIntoList(LST_ShowPipesJcts, 8, , , , , True, True)
-                LoadJctsIntoList(LST_ShowPipesJcts, 9, , , , , , True)
-                LoadJctsIntoList(LST_ShowPipesJcts, 10, , , , , , True)
-                LoadJctsIntoList(LST_ShowPipesJcts, 21, , , , , , True)
-                LoadJctsIntoList(LST_ShowPipesJcts, 27, , , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 8, False, , , , True, True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 9, False, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 10, False, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 21, False, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 27, False, , , , , True)
                 FRA_ShowPipes.Text = "Valves in Design Alert"
 
             Case objtypesEnum.objtypeHexSummary
-                LoadJctsIntoList(LST_ShowPipesJcts, 15, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 15, False, , , , True)
                 FRA_ShowPipes.Text = "Heat Exchangers in Design Alert"
 
             Case objtypesEnum.objtypeTankSummary
-                LoadJctsIntoList(LST_ShowPipesJcts, 2, , , , , True)
+                LoadJctsIntoList(LST_ShowPipesJcts, 2, False, , , , True)
                 FRA_ShowPipes.Text = "Reservoirs in Design Alert"
 
             Case objtypesEnum.objtypeCostReport

@@ -803,7 +803,7 @@ Again:
     ''' Returns the first pipe whose upstream end is this node, i.e. one leaving it. Returns Nothing
     ''' if there is none.
     ''' </summary>
-    Friend Function FindDownPipe(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As EPA_Pipe
+    Friend Shared Function FindDownPipe(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As EPA_Pipe
         Dim i As Integer
         For i = 1 To pipes.Length - 1
             If pipes(i).UpstreamNumber = number Then
@@ -812,7 +812,7 @@ Again:
         Next
     End Function
 
-    Friend Function FindCommonJunctionFromNumber(ByVal number As Integer, ByVal allJcts() As EPA_CommonJct)
+    Friend Shared Function FindCommonJunctionFromNumber(ByVal number As Integer, ByVal allJcts() As EPA_CommonJct)
         Dim i As Integer
 
         For i = 1 To allJcts.Length - 1
@@ -838,7 +838,7 @@ Again:
     ''' Junctions are searched before reservoirs and tanks, so the first match by number wins. If
     ''' nothing matches, the result is 0 and type keeps the value it was passed in with.
     ''' </summary>
-    Friend Function FindJunctionIndexFromNumber(ByVal number As Integer, ByVal jcts() As EPA_Jct, ByVal resvrs() As EPA_Reservoir, ByVal tanks() As EPA_Tank, ByRef type As EPA_JunctionTypes) As Integer
+    Friend Shared Function FindJunctionIndexFromNumber(ByVal number As Integer, ByVal jcts() As EPA_Jct, ByVal resvrs() As EPA_Reservoir, ByVal tanks() As EPA_Tank, ByRef type As EPA_JunctionTypes) As Integer
         Dim i As Integer
         For i = 1 To jcts.Length - 1
             If jcts(i).Number = number Then

@@ -44,7 +44,7 @@ Partial Friend Class EPANetFile
     ''' number, letters or not: "J12" gives True, "12.5" gives False. No return type is declared, so
     ''' callers receive the Boolean as an Object.
     ''' </summary>
-    Public Function HasAlphaCharacters(StringToCheck As String)
+    Public Shared Function HasAlphaCharacters(StringToCheck As String)
         If IsNumeric(StringToCheck) = False Then
             'It has Alpha characters 
             Return True

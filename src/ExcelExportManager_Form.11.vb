@@ -22,20 +22,20 @@ Partial Friend Class ExcelExportManager_Form
             Case ComponentData.objtypesEnum.objtypeForceGraph, ComponentData.objtypesEnum.objtypeSlurrySystemCurveGraph, ComponentData.objtypesEnum.objtypeTransientPipeGraph, ComponentData.objtypesEnum.objtypePFAGraph, ComponentData.objtypesEnum.objTypePumpSystemCurveGraph, ComponentData.objtypesEnum.objtypeTransientJctGraph, ComponentData.objtypesEnum.objtypeProfileGraph, ComponentData.objtypesEnum.objtypeXTSTransientGraph
                 SelectedName = BuildComboListGraphListItems(ObjectType)
             Case ComponentData.objtypesEnum.objtypeCostReport
-                GRD_ExportObjs.TextMatrix(Row, 4) = ALL_STRING 'Display ALL
+                GRD_ExportObjs.TextMatrix(Row, 4) = ExcelExportManager.ALL_STRING 'Display ALL
                 ' The -1000 cell data in column 4 pairs with the ALL text, whereas -99999 is the
                 ' data used for every N/A cell in this method.
                 SetGridCellDataInteger(GRD_ExportObjs, -1000, Row, 4) 'Enable the ALL button to stay checked
-                GRD_ExportObjs.TextMatrix(Row, 5) = NA_STRING 'Display [N/A]
+                GRD_ExportObjs.TextMatrix(Row, 5) = ExcelExportManager.NA_STRING 'Display [N/A]
                 SetGridCellDataInteger(GRD_ExportObjs, -99999, Row, 5) 'Set to N/A
-                GRD_ExportObjs.TextMatrix(Row, 6) = NA_STRING 'Display [N/A]
+                GRD_ExportObjs.TextMatrix(Row, 6) = ExcelExportManager.NA_STRING 'Display [N/A]
                 SetGridCellDataInteger(GRD_ExportObjs, -99999, Row, 6) 'Set to N/A
                 ' Returning here skips the N/A block below, so a cost report row is never reported
                 ' as having no object, even though columns 5 and 6 show N/A.
                 Return False
             Case ComponentData.objtypesEnum.objtypeForceSet
                 ' A force set row is marked N/A only when its column 3 text carries an asterisk.
-                If GRD_ExportObjs.TextMatrix(Row, 3).Contains("*") Then SelectedName = NA_STRING
+                If GRD_ExportObjs.TextMatrix(Row, 3).Contains("*") Then SelectedName = ExcelExportManager.NA_STRING
             Case Else
                 ' Any other type uses its first object's name, and a row becomes N/A only when
                 ' GetFirstObject returns NA_STRING.
@@ -43,12 +43,12 @@ Partial Friend Class ExcelExportManager_Form
         End Select
 
         'Display [N/A]
-        If SelectedName = NA_STRING Then
-            GRD_ExportObjs.TextMatrix(Row, 4) = NA_STRING
+        If SelectedName = ExcelExportManager.NA_STRING Then
+            GRD_ExportObjs.TextMatrix(Row, 4) = ExcelExportManager.NA_STRING
             SetGridCellDataInteger(GRD_ExportObjs, -99999, Row, 4)
-            GRD_ExportObjs.TextMatrix(Row, 5) = NA_STRING
+            GRD_ExportObjs.TextMatrix(Row, 5) = ExcelExportManager.NA_STRING
             SetGridCellDataInteger(GRD_ExportObjs, -99999, Row, 5)
-            GRD_ExportObjs.TextMatrix(Row, 6) = NA_STRING
+            GRD_ExportObjs.TextMatrix(Row, 6) = ExcelExportManager.NA_STRING
             SetGridCellDataInteger(GRD_ExportObjs, -99999, Row, 6)
             Return True
         End If

@@ -15,7 +15,7 @@ Partial Class ExcelExportManager_Form
             Select Case GSCObjectID
 
                 Case -1000, -999, -1
-                    Return NA_STRING
+                    Return ExcelExportManager.NA_STRING
                 Case Else
                     'Set the first available parameter as selected
                     For Each exp In GetWhichParameterListToUse(ObjectType)
@@ -39,9 +39,9 @@ Partial Class ExcelExportManager_Form
 
         ' Special choices map to fixed IDs: NONE -1, NA -999, ALL -1000. The reverse functions
         ' below use the same codes.
-        If Parameter = NONE_STRING Then Return -1
-        If Parameter = NA_STRING Then Return -999
-        If Parameter = ALL_STRING Then Return -1000
+        If Parameter = ExcelExportManager.NONE_STRING Then Return -1
+        If Parameter = ExcelExportManager.NA_STRING Then Return -999
+        If Parameter = ExcelExportManager.ALL_STRING Then Return -1000
 
         For Each exp In GetWhichParameterListToUse(ObjectType)
             If exp.OutputControlName = Parameter Then
@@ -130,9 +130,9 @@ Partial Class ExcelExportManager_Form
                                             ByVal ParameterID As Integer,
                                             ByVal GSCObjectID As Integer) As String
 
-        If ParameterID = -1 Then Return NONE_STRING
-        If ParameterID = -999 Then Return NA_STRING
-        If ParameterID = -1000 Then Return ALL_STRING
+        If ParameterID = -1 Then Return ExcelExportManager.NONE_STRING
+        If ParameterID = -999 Then Return ExcelExportManager.NA_STRING
+        If ParameterID = -1000 Then Return ExcelExportManager.ALL_STRING
 
         For Each Param In GetWhichParameterListToUse(ObjectType)
 
@@ -204,7 +204,7 @@ Partial Class ExcelExportManager_Form
                     ' A unit family of -1 means the parameter has no units, so the list holds only
                     ' the NONE entry under key -1.
                     If Param.UnitFamily = -1 Then
-                        CurrentParameterUnitsSortedList.Add(-1, NONE_STRING)
+                        CurrentParameterUnitsSortedList.Add(-1, ExcelExportManager.NONE_STRING)
 
                     Else
 
@@ -261,9 +261,9 @@ Partial Class ExcelExportManager_Form
                                                 ByVal ParameterID As Integer,
                                                 Optional ByVal GSCObjectID As Integer = 0) As String
 
-        If ParameterID = -1 Then Return NONE_STRING
-        If ParameterID = -999 Then Return NA_STRING
-        If ParameterID = -1000 Then Return ALL_STRING
+        If ParameterID = -1 Then Return ExcelExportManager.NONE_STRING
+        If ParameterID = -999 Then Return ExcelExportManager.NA_STRING
+        If ParameterID = -1000 Then Return ExcelExportManager.ALL_STRING
 
         If IsGSCSearch(ObjectType) Then
 
@@ -284,7 +284,7 @@ Partial Class ExcelExportManager_Form
                     If exp.UnitFamily >= 0 Then
                         Return ComponentData.ParameterData.PreferredUnits(exp.UnitFamily)
                     Else
-                        Return NONE_STRING
+                        Return ExcelExportManager.NONE_STRING
                     End If
 
                 End If
@@ -301,9 +301,9 @@ Partial Class ExcelExportManager_Form
                                            Optional ByVal GSCObjectID As Integer = 0) As Integer
 
 
-        If UnitString = NONE_STRING Then Return -1
-        If UnitString = NA_STRING Then Return -999
-        If UnitString = ALL_STRING Then Return -1000
+        If UnitString = ExcelExportManager.NONE_STRING Then Return -1
+        If UnitString = ExcelExportManager.NA_STRING Then Return -999
+        If UnitString = ExcelExportManager.ALL_STRING Then Return -1000
 
         Select Case ObjectType
 
@@ -355,9 +355,9 @@ Partial Class ExcelExportManager_Form
                                           ByVal Key As Integer,
                                           Optional ByVal GSCObjectID As Integer = 0) As String
 
-        If Key = -1 Then Return NONE_STRING
-        If Key = -999 Then Return NA_STRING
-        If Key = -1000 Then Return ALL_STRING
+        If Key = -1 Then Return ExcelExportManager.NONE_STRING
+        If Key = -999 Then Return ExcelExportManager.NA_STRING
+        If Key = -1000 Then Return ExcelExportManager.ALL_STRING
 
         ' With -999 arguments the key is read from the list left by the previous build.
         If (ObjectType <> -999 And ParameterID <> -999) Then

@@ -33,7 +33,7 @@ Friend Class FittingLossCategory
                 For j = 1 To mvarNumSubTypes(i)
                     ArrayNum = mvarSubTypeDynArrayNum(i, j)
                     For k = 1 To mvarLossIndex(ArrayNum).NumElements
-                        LossIndex = mvarLossIndex(ArrayNum).value(k)
+                        LossIndex = mvarLossIndex(ArrayNum).Element(k)
                         LocalItem = mvarParentMgr.AddLossItem(LossIndex)
                         DisplayName = LocalItem.GetDisplayName(2, ShowSourceLetter)
                         ' The item data is the manager's list index, so the combo lists items in
@@ -69,7 +69,7 @@ Friend Class FittingLossCategory
             For j = 1 To mvarNumSubTypes(i)
                 ArrayNum = mvarSubTypeDynArrayNum(i, j)
                 For k = 1 To mvarLossIndex(ArrayNum).NumElements
-                    LossIndex = mvarLossIndex(ArrayNum).value(k)
+                    LossIndex = mvarLossIndex(ArrayNum).Element(k)
                     LocalItem = mvarParentMgr.AddLossItem(LossIndex)
                     DisplayName = LocalItem.GetDisplayName(2, ShowSourceLetter)
                     NumItems = NumItems + 1
@@ -251,7 +251,7 @@ Friend Class FittingLossCategory
             For j = 1 To mvarNumSubTypes(i)
                 ArrayNum = mvarSubTypeDynArrayNum(i, j)
                 For k = 1 To mvarLossIndex(ArrayNum).NumElements
-                    LossIndex = mvarLossIndex(ArrayNum).value(k)
+                    LossIndex = mvarLossIndex(ArrayNum).Element(k)
                     If mvarParentMgr.AddLossItem(LossIndex).IsFavorite Then
                         Return True
                     End If
@@ -310,7 +310,7 @@ Friend Class FittingLossCategory
 
             For i = 1 To mvarNumTypes
                 ArrayNum = mvarSubTypeDynArrayNum(i, 1)
-                LossIndex = mvarLossIndex(ArrayNum).value(1)
+                LossIndex = mvarLossIndex(ArrayNum).Element(1)
 
                 .AddItem("")
                 .TextMatrix(.Rows - 1, 0) = mvarTypeName(i)
@@ -339,7 +339,7 @@ Friend Class FittingLossCategory
 
                     ArrayNum = mvarSubTypeDynArrayNum(i, j)
                     For k = 1 To mvarLossIndex(ArrayNum).NumElements
-                        LossIndex = mvarLossIndex(ArrayNum).value(k)
+                        LossIndex = mvarLossIndex(ArrayNum).Element(k)
                         LocalItem = mvarParentMgr.AddLossItem(LossIndex)
                         DisplayName = LocalItem.GetDisplayName(3, True)
 
@@ -443,7 +443,7 @@ Friend Class FittingLossCategory
                     'Add items.
                     ArrayNum = mvarSubTypeDynArrayNum(TypeNum, SubTypeNum)
                     For ItemNum = 1 To mvarLossIndex(ArrayNum).NumElements
-                        LossIndex = mvarLossIndex(ArrayNum).value(ItemNum)
+                        LossIndex = mvarLossIndex(ArrayNum).Element(ItemNum)
                         ItemKey = SubTypeKey & "I" & ToSTR(LossIndex)
                         ItemNode = AddNodeToTreeView(LocalTree, SubTypeKey, ItemKey, mvarParentMgr.AddLossItem(LossIndex).GetDisplayName(3, True), -1, Nothing)
                     Next ItemNum
@@ -622,7 +622,7 @@ Friend Class FittingLossCategory
             For j = 1 To mvarNumSubTypes(i)
                 ArrayNum = mvarSubTypeDynArrayNum(i, j)
                 For k = 1 To mvarLossIndex(ArrayNum).NumElements
-                    LossIndex = mvarLossIndex(ArrayNum).value(k)
+                    LossIndex = mvarLossIndex(ArrayNum).Element(k)
                     If mvarParentMgr.AddLossItem(LossIndex).IsFavorite Then
                         NumFavorites = NumFavorites + 1
                         ReturnString = ReturnString & "," & mvarParentMgr.AddLossItem(LossIndex).ID.ToString()

@@ -355,7 +355,7 @@ Partial Friend Class GraphData_Form
                     BoolResult = False
                 Case JCT_JetPump
                     BoolResult = False
-                Case JCT_Turbine
+                Case JunctionTypeEnum.TURBINE
                     BoolResult = False
                 Case JCT_JoinBranch
                     BoolResult = False
@@ -375,7 +375,7 @@ Partial Friend Class GraphData_Form
                 Case JCT_FourPortValve
                 ' JCT_Turbine already matched the earlier Case, and Select Case runs only the
                 ' first match, so turbines get False.
-                Case JCT_Turbine
+                Case JunctionTypeEnum.TURBINE
                 Case JCT_ThreeWayValve
                 Case JCT_CrossSection
             End Select

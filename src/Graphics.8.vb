@@ -411,6 +411,24 @@ Partial Module Graphics
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Called after NumActionSets workspace action sets were done, undone or redone. Existing
+    ''' output is cleared once the user confirms. If the user declines, those sets are reverted:
+    ''' ListType is the list that now holds them, the undo list after a change or a redo and the
+    ''' redo list after an undo.
+    ''' </summary>
+    Friend Sub CheckForClearOutput(ByVal ListArchetype As UndoRedoMgr.actionListArchetypeEnum, ByVal NumActionSets As Integer, ByVal ListType As UndoRedoMgr.actionListEnum)
+        Dim UserCanceled As Boolean = False
+        ClearOutputWindows(False, True, True, UserCanceled, True)
+        If UserCanceled Then
+            If ListType = UndoRedoMgr.actionListEnum.actionListUndo Then
+                UndoRedoManager.UndoActionSet(ListArchetype, NumActionSets, True, False)
+            Else
+                UndoRedoManager.RedoActionSet(ListArchetype, NumActionSets, True)
+            End If
+        End If
+    End Sub
     ''' <summary>
     ''' This routine loops through the junctions and forms the necessary controls.
     ''' </summary>

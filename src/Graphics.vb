@@ -670,4 +670,16 @@ Partial Module Graphics
 
 #End Region
 
+    ''' <summary>
+    ''' Count distinct colours, full saturation at the given luminosity (0..240 as in AFTHSLColor),
+    ''' with hues spread evenly round the colour circle starting at red.
+    ''' </summary>
+    Friend Function GetNumberOfUniqueColors(ByVal Count As Integer, ByVal Luminosity As Double) As List(Of Color)
+        Dim Colors As New List(Of Color)
+        For i As Integer = 0 To Count - 1
+            Colors.Add(New AFTHSLColor(i * 240.0 / Count, 240, Luminosity).Color)
+        Next
+        Return Colors
+    End Function
+
 End Module

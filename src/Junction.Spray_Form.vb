@@ -18,7 +18,7 @@ Partial Friend Class Spray_Form
     ''' This initializer runs when the form is constructed, so it holds the saved flag as it was
     ''' at open, not at close.
     ''' </summary>
-    Private ModelSavedStateAfterClose As Boolean = GlobalDeclarations.ModelSavedFlag
+    Private ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
     Private TTController As New DevExpress.Utils.ToolTipController
 
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -44,6 +44,7 @@ Partial Friend Class Spray_Form
         CMB_EventSecondLocation_SecondEvent.BindEnd()
     End Sub
 
+    Private avb As Boolean
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
         ' Disposing is False when reached from the finalizer. Then only the base class cleanup

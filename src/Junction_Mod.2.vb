@@ -107,7 +107,7 @@ Partial Module Junction_Mod
                     Next CurDB
                 End If
             End If
-            If LocalJctObj.JctType = ComponentTypeCompressor Then
+            If LocalJctObj.JctType = JunctionTypeEnum.PUMP Then
                 ' The blank separator is only needed when the cost library section was written
                 ' above.
                 If ShowFullCostInfo() Then LocalList.RENVEVIAListAdd("", -1)
@@ -155,7 +155,7 @@ Partial Module Junction_Mod
                  & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaintenance), PercentString) & Percentage, -1)
                 ' The operation cost multiplier is listed only for compressors, matching the
                 ' energy cost section above.
-                If .JctType = ComponentTypeCompressor Then
+                If .JctType = JunctionTypeEnum.PUMP Then
                     LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeOperation, False) _
                       & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeOperation), PercentString) & Percentage, -1)
                 End If
@@ -163,7 +163,7 @@ Partial Module Junction_Mod
 
             If ShowFullCostInfo() Then
                 ' Maximum cost groups are listed only for compressors and control valves.
-                If LocalJctObj.JctType = ComponentTypeCompressor Or LocalJctObj.JctType = ComponentTypeControlValve Then
+                If LocalJctObj.JctType = JunctionTypeEnum.PUMP Or LocalJctObj.JctType = JunctionTypeEnum.CONTROL_VALVE Then
                     LocalList.RENVEVIAListAdd("", -1)
                     LocalList.RENVEVIAListAdd("=== MAXIMUM COST GROUPS ===", -1)
                     LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial, False) _
@@ -284,22 +284,22 @@ Partial Module Junction_Mod
                 GetEventText = "EGL at Pipe"
             Case optEventTypeEnum.optEventTypeFanSpeed
                 If QualifiedEventsOnly Then
-                    If NumberOfComponentTypes(ComponentTypeCompressor) = 0 Then Exit Function
+                    If NumberOfComponentTypes(JunctionTypeEnum.PUMP) = 0 Then Exit Function
                 End If
                 GetEventText = "Compressor/Fan Speed"
             Case optEventTypeEnum.optEventTypeCheckValveState
                 If QualifiedEventsOnly Then
-                    If NumberOfComponentTypes(ComponentTypeCheckValve) = 0 Then Exit Function
+                    If NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) = 0 Then Exit Function
                 End If
                 GetEventText = "Check Valve State"
             Case optEventTypeEnum.optEventTypeReliefValveState
                 If QualifiedEventsOnly Then
-                    If NumberOfComponentTypes(ComponentTypeReliefValve) = 0 Then Exit Function
+                    If NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) = 0 Then Exit Function
                 End If
                 GetEventText = "Relief Valve State"
             Case optEventTypeEnum.optEventTypeControlValveState
                 If QualifiedEventsOnly Then
-                    If NumberOfComponentTypes(ComponentTypeControlValve) = 0 Then Exit Function
+                    If NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) = 0 Then Exit Function
                 End If
                 GetEventText = "Control Valve State"
             Case optEventTypeEnum.optEventTypePressStaticAcrossJunction
@@ -325,24 +325,24 @@ Partial Module Junction_Mod
                 GetEventText = "Spray Discharge Outflow"
             Case optEventTypeEnum.optEventTypeTankPressure
                 If QualifiedEventsOnly Then
-                    If NumberOfComponentTypes(ComponentTypeTank) = 0 Then Exit Function
+                    If NumberOfComponentTypes(JunctionTypeEnum.TANK) = 0 Then Exit Function
                 End If
                 GetEventText = "Tank Pressure"
             Case optEventTypeEnum.optEventTypeTankGasMass
                 If QualifiedEventsOnly Then
-                    If NumberOfComponentTypes(ComponentTypeTank) = 0 Then Exit Function
+                    If NumberOfComponentTypes(JunctionTypeEnum.TANK) = 0 Then Exit Function
                 End If
                 GetEventText = "Tank Gas Mass"
             Case optEventTypeEnum.optEventTypeTankTemperature
                 If QualifiedEventsOnly Then
-                    If NumberOfComponentTypes(ComponentTypeTank) = 0 Then Exit Function
+                    If NumberOfComponentTypes(JunctionTypeEnum.TANK) = 0 Then Exit Function
                 End If
                 GetEventText = "Tank Temperature"
             Case optEventTypeEnum.optEventTypeValveOpenPercent
                 If QualifiedEventsOnly Then
                     ' The event qualifies if any one of these valve types exists. It is rejected
                     ' only when all three counts are zero.
-                    If NumberOfComponentTypes(ComponentTypeControlValve) = 0 _
+                    If NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) = 0 _
                      And NumberOfComponentTypes(ComponentTypeButterflyValve) = 0 _
                      And NumberOfComponentTypes(ComponentTypeBallValve) = 0 Then Exit Function
                 End If
@@ -351,18 +351,18 @@ Partial Module Junction_Mod
                 If QualifiedEventsOnly Then
                     ' Cv, like Kv below, needs at least one of these four valve types.
                     If NumberOfComponentTypes(ComponentTypeButterflyValve) = 0 _
-                     And NumberOfComponentTypes(ComponentTypeControlValve) = 0 _
-                     And NumberOfComponentTypes(ComponentTypeCheckValve) = 0 _
-                     And NumberOfComponentTypes(ComponentTypeReliefValve) = 0 Then Exit Function
+                     And NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) = 0 _
+                     And NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) = 0 _
+                     And NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) = 0 Then Exit Function
                 End If
                 GetEventText = "Cv"
 
             Case optEventTypeEnum.optEventTypeKv
                 If QualifiedEventsOnly Then
                     If NumberOfComponentTypes(ComponentTypeButterflyValve) = 0 _
-                     And NumberOfComponentTypes(ComponentTypeControlValve) = 0 _
-                     And NumberOfComponentTypes(ComponentTypeCheckValve) = 0 _
-                     And NumberOfComponentTypes(ComponentTypeReliefValve) = 0 Then Exit Function
+                     And NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) = 0 _
+                     And NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) = 0 _
+                     And NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) = 0 Then Exit Function
                 End If
                 GetEventText = "Kv"
 

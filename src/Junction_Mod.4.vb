@@ -808,14 +808,14 @@ ErrorMessage:
         ' multiplies K by 0.25.
         If Angle = 90 Then
             'right angle bend only
-            If ElbowType = cSmoothBend Then
+            If ElbowType = elbowTypeEnum.elbowTypeSmooth Then
                 'Smooth elbow
                 Return K_Bend_90_Smooth(d, R_D) * (localBaseAreaRatio ^ 2)
             ElseIf ElbowType = 2 Then
                 'Mitre bend (3 or more cuts)
                 Return K_Bend_90_Mitre(d)
 
-            ElseIf ElbowType = cStandardBend Then
+            ElseIf ElbowType = elbowTypeEnum.elbowTypeStandard Then
                 'Standard elbow
                 Return K_Bend_90_Standard(d) * (localBaseAreaRatio ^ 2)
 
@@ -824,11 +824,11 @@ ErrorMessage:
 
         Else
             'Bend with arbitrary angle
-            If ElbowType = cSmoothBend Then
+            If ElbowType = elbowTypeEnum.elbowTypeSmooth Then
                 'Smooth elbow
                 Return K_Bend_Any_Smooth(d, R_D, Angle)
 
-            ElseIf ElbowType = cStandardBend Then
+            ElseIf ElbowType = elbowTypeEnum.elbowTypeStandard Then
                 'Standard elbow
                 Return K_Bend_45_Standard(d) * (localBaseAreaRatio ^ 2)
 

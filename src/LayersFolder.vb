@@ -20,7 +20,7 @@ Friend Class LayersFolder
         FolderIconIndex = FolderParts(1)
         FolderCollapsed = CBool(CInt(FolderParts(2)))
         LayerIDsInFolder = New List(Of Integer)
-        For Each Str In FolderParts(3).Split(",")
+        For Each Str As String In FolderParts(3).Split(",")
             ' Skips empty entries so an empty layer part, as in "3|20|0|", gives no layers.
             If Str = "" Then
                 Continue For

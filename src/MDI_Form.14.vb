@@ -453,8 +453,8 @@ Partial Friend Class MDI_Form
 			MsgStr = MsgStr + ToSTR(TotalFlow) + " " + GetPreferredFlowUnits(ParameterData.FlowType)
 
 			' The warning appears only when volume input was summed, variable properties are
-			' enabled and ConstantDensity is TS_TRUE.
-			If (IncludesVolume = True) And (SystemData.VariableProperties >= varPrpsEnum.ONE_VAR_ENABLED) And (SystemData.ConstantDensity = TriState.TS_TRUE) Then
+			' enabled and ConstantDensity is TriState.True (-1).
+			If (IncludesVolume = True) And (SystemData.VariableProperties >= varPrpsEnum.ONE_VAR_ENABLED) And (SystemData.ConstantDensity = TriState.True) Then
 				MsgStr = MsgStr & vbCrLf & vbCrLf & "WARNING! This model assumes variable fluid density exists. Some of the selected flow junctions have volumetric flow rate input. The total flow shown above may be in error."
 			End If
 

@@ -58,19 +58,19 @@ Partial Friend Class MDI_Form
 
                     ' Fluid completeness is recomputed in every branch, so each switch of analysis
                     ' type refreshes that checklist entry.
-                    CheckList(CheckListConstants.CL_FluidProperties) = Fluid_Mod.IsFluidAllDefined
+                    CheckList_Status(CheckListConstants.CL_FluidProperties) = Fluid_Mod.IsFluidAllDefined
 
                     ' Project settings are re-checked only while already marked complete; an entry
                     ' that is false stays false here and must be cleared elsewhere.
-                    If CheckList(CheckListConstants.CL_ProjectSettings) Then CheckList(CheckListConstants.CL_ProjectSettings) = Workspace_Mod.CheckAllDefined()
+                    If CheckList_Status(CheckListConstants.CL_ProjectSettings) Then CheckList_Status(CheckListConstants.CL_ProjectSettings) = Workspace_Mod.CheckAllDefined()
 
                     ' Transient control completeness is recomputed only for the two transient
                     ' types; the steady branches leave its last value in the checklist.
-                    CheckList(CheckListConstants.CL_TransientControls) = CheckTransientControlComplete()
+                    CheckList_Status(CheckListConstants.CL_TransientControls) = CheckTransientControlComplete()
 
                 Case GlobalDeclarations.analysisTypeEnum.analysisTypeSteady ' STEADY ANALYSIS IS SELECTED
 
-                    CheckList(CheckListConstants.CL_FluidProperties) = Fluid_Mod.IsFluidAllDefined
+                    CheckList_Status(CheckListConstants.CL_FluidProperties) = Fluid_Mod.IsFluidAllDefined
 
                     FORMMenus.tb_Analysis_Transient.Checked = False
                     FORMMenus.tb_Analysis_Steady.Checked = True
@@ -79,7 +79,7 @@ Partial Friend Class MDI_Form
                 ' items.
                 Case GlobalDeclarations.analysisTypeEnum.analysisTypeSteadyMOC
 
-                    CheckList(CheckListConstants.CL_FluidProperties) = Fluid_Mod.IsFluidAllDefined
+                    CheckList_Status(CheckListConstants.CL_FluidProperties) = Fluid_Mod.IsFluidAllDefined
 
 
                     FORMMenus.tb_Analysis_Transient.Checked = False

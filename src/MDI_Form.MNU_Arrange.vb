@@ -14,6 +14,7 @@ Partial Friend Class MDI_Form
         Dim ParentScenIdx As Integer		
         Dim tempDbl As Double
         Dim tempStr As String
+        Dim errval As Integer
         
         ' Get user choice of what to reset
         Dim GeneralOptionForm As New General_RadioButtons_Form

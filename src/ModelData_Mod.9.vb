@@ -70,7 +70,7 @@ Partial Module ModelData_Mod
             ' Type 0 stands for entries with no named type and is listed as "None". Types 1 upward
             ' come from AddLossMgr(1). The section heading is written even when no type yields
             ' entries.
-            If NumberOfComponentTypes(CI_Bends) > 0 Or MyListType(1) = True Then
+            If NumberOfComponentTypes(JunctionTypeEnum.ELBOW) > 0 Or MyListType(1) = True Then
                 .Items.Add(" ")
                 .Items.Add("-- Elbows --")
                 For LType = 0 To AddLossMgr(1).NumTypes
@@ -84,19 +84,19 @@ Partial Module ModelData_Mod
                     ' Compare Text.
                     Select Case ComponentName
                         Case "None"
-                            [CType] = CI_Bends
+                            [CType] = JunctionTypeEnum.ELBOW
                             HasFlanges = 3
                         Case "Standard Threaded"
-                            [CType] = CI_Bends
+                            [CType] = JunctionTypeEnum.ELBOW
                             HasFlanges = 1
                         Case "Mitre"
-                            [CType] = CI_Bends
+                            [CType] = JunctionTypeEnum.ELBOW
                             HasFlanges = 2
                         Case "Smooth Flanged"
-                            [CType] = CI_Bends
+                            [CType] = JunctionTypeEnum.ELBOW
                             HasFlanges = 0
                         Case Else
-                            [CType] = CI_Bends
+                            [CType] = JunctionTypeEnum.ELBOW
                             HasFlanges = -1
                     End Select
                     ' ReDim without Preserve clears the array, so entries from the previous type
@@ -162,7 +162,7 @@ Partial Module ModelData_Mod
                 End If
             End If
 
-            If NumberOfComponentTypes(CI_Valves) > 0 Or MyListType(2) = True Then
+            If NumberOfComponentTypes(JunctionTypeEnum.VALVE) > 0 Or MyListType(2) = True Then
                 .Items.Add(" ")
                 .Items.Add("-- Valves --")
                 For LType = 0 To AddLossMgr(2).NumTypes
@@ -173,10 +173,10 @@ Partial Module ModelData_Mod
                     End If
                     Select Case ComponentName
                         Case "None"
-                            [CType] = CI_Valves
+                            [CType] = JunctionTypeEnum.VALVE
                             HasFlanges = 1
                         Case Else
-                            [CType] = CI_Valves
+                            [CType] = JunctionTypeEnum.VALVE
                             HasFlanges = -1
                     End Select
                     ReDim InfoString(CompCount)
@@ -248,10 +248,10 @@ Partial Module ModelData_Mod
                     End If
                     Select Case ComponentName
                         Case "None"
-                            [CType] = CI_Valves
+                            [CType] = JunctionTypeEnum.VALVE
                             HasFlanges = 3
                         Case Else
-                            [CType] = CI_Valves
+                            [CType] = JunctionTypeEnum.VALVE
                             HasFlanges = -1
                     End Select
                     ReDim InfoString(CompCount)
@@ -371,7 +371,7 @@ Partial Module ModelData_Mod
             End If
             ' The flag tracks the General Components heading, which is written only before the
             ' first type with entries.
-            If NumberOfComponentTypes(CI_GenComps) > 0 Or MyListType(6) = True Then
+            If NumberOfComponentTypes(JunctionTypeEnum.GENCOMP) > 0 Or MyListType(6) = True Then
                 OtherControlValves = False
                 For LType = 0 To AddLossMgr(6).NumTypes
                     If LType = 0 Then
@@ -381,20 +381,20 @@ Partial Module ModelData_Mod
                     End If
                     Select Case ComponentName
                         Case "None"
-                            [CType] = CI_GenComps
+                            [CType] = JunctionTypeEnum.GENCOMP
                             HasFlanges = 0
                         ' "Screen" and "Tee" types are requested as "None" with code -1, and so
                         ' are listed under the heading "None".
                         Case "Screen"
                             ComponentName = "None"
-                            [CType] = CI_GenComps
+                            [CType] = JunctionTypeEnum.GENCOMP
                             HasFlanges = -1
                         Case "Tee"
                             ComponentName = "None"
-                            [CType] = CI_GenComps
+                            [CType] = JunctionTypeEnum.GENCOMP
                             HasFlanges = -1
                         Case Else
-                            [CType] = CI_GenComps
+                            [CType] = JunctionTypeEnum.GENCOMP
                             HasFlanges = -1
                     End Select
                     ReDim InfoString(CompCount)

@@ -14,15 +14,15 @@ Public Class NewVersionWelcome
     Private ReadOnly Property NavBarBackColor As System.Drawing.Color
         Get
             Dim AppName As String = ""
-            If GetAppNumber(AppName) = ProductID.Fathom Then
+            If GetAppNumber(AppName) = appNumbers.appNumberFathom Then
                 Return Color.FromArgb(49, 77, 132)
             End If
             AppName = ""
-            If GetAppNumber(AppName) = ProductID.Arrow Then
+            If GetAppNumber(AppName) = appNumbers.appNumberArrow Then
                 Return Color.FromArgb(30, 67, 64)
             End If
             AppName = ""
-            If GetAppNumber(AppName) = ProductID.Impulse Then
+            If GetAppNumber(AppName) = appNumbers.appNumberImpulse Then
                 Return Color.FromArgb(133, 26, 14)
             End If
             Return Color.FromArgb(194, 95, 38)
@@ -75,13 +75,13 @@ Public Class NewVersionWelcome
         Dim AppName As String = ""
 
         Select Case GetAppNumber(AppName)
-            Case ProductID.Fathom
+            Case appNumbers.appNumberFathom
                 Icon = My.Resources.AFT_Fathom_64x64_ico
-            Case ProductID.Arrow
+            Case appNumbers.appNumberArrow
                 Icon = My.Resources.AFT_Arrow_64x64_ico
-            Case ProductID.Impulse
+            Case appNumbers.appNumberImpulse
                 Icon = My.Resources.AFT_Impulse_64x64_ico
-            Case ProductID.xStream
+            Case appNumbers.appNumberXStream
                 Icon = My.Resources.AFT_XStream_64x64_ico
         End Select
 
@@ -96,16 +96,16 @@ Public Class NewVersionWelcome
         BTN_OK.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "OK")
         AppName = ""
         Select Case GetAppNumber(AppName)
-            Case ProductID.Fathom
+            Case appNumbers.appNumberFathom
                 Banner.Image = My.Resources.AFT_Welcome_Fathom
                 CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", AFTAppName)
-            Case ProductID.Arrow
+            Case appNumbers.appNumberArrow
                 Banner.Image = My.Resources.AFT_Welcome_Arrow
                 CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", AFTAppName)
-            Case ProductID.Impulse
+            Case appNumbers.appNumberImpulse
                 Banner.Image = My.Resources.AFT_Welcome_Impulse
                 CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", AFTAppName)
-            Case ProductID.xStream
+            Case appNumbers.appNumberXStream
                 Banner.Image = My.Resources.AFT_Welcome_xStream
                 CHK_ShowOnStart.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Show this window when xxxx starts", AFTAppName)
         End Select

@@ -358,7 +358,7 @@ Partial Module Optimization_Mod
 
                             'Initial check of cost and refers to type
                             If .CostItem(K).CostType = CostTypes(J) Then
-                                If .JctType = objtypeJctPump And Not .CostItem(K).IsKBaseCost Then
+                                If .JctType = JunctionTypeEnum.PUMP And Not .CostItem(K).IsKBaseCost Then
                                     'Straight Cost - check config
                                     If .JPump.CurrentConfig = 0 Or .JPump.PumpType <> 0 Then
                                         KBaseCostPlus = True
@@ -406,7 +406,7 @@ SimulateCostAtNextTimeStep:
                                         If Not EmptyString(.CostItem(K).SizeScaleTable) Or .CostItem(K).IsKBaseCost Then
 
                                             'If junction is pump then get the pump power from the transient or static results
-                                            If .JctType = objtypeJctPump Then
+                                            If .JctType = JunctionTypeEnum.PUMP Then
                                                 ' These are one-entry arrays, index 1 only. Temp50
                                                 ' holds the junction index asked for, and Temp49
                                                 ' receives the result.
@@ -448,7 +448,7 @@ SimulateCostAtNextTimeStep:
                                                     If (CurrentOptimizationStatus <> OptimizeStatusEnum.optimizeStateBestFeasibleButNotOptimal) And (OptimizationData.OptimizeLevel <> optobjOptimizeLevelEnum.optdegreesOptimizeDB) Then UsesUnitBasedCost = True
                                                 End If
 
-                                            ElseIf .JctType = objtypeValve Then
+                                            ElseIf .JctType = JunctionTypeEnum.VALVE Then
                                                 'Get transient analysis or static analysis result
                                                 ReDim Temp49(1)
                                                 ReDim Temp50(1)
@@ -541,7 +541,7 @@ SimulateCostAtNextTimeStep:
 
                                     Case costperEnum.costperPower
 
-                                        If .JctType = objtypeJctPump Then
+                                        If .JctType = JunctionTypeEnum.PUMP Then
 
                                             'Add mechanical and/or thermal power needs here
                                             ReDim Temp49(1)
@@ -570,7 +570,7 @@ SimulateCostAtNextTimeStep:
 
                                     Case costperEnum.costperEnergy
 
-                                        If .JctType = objtypeJctPump Then
+                                        If .JctType = JunctionTypeEnum.PUMP Then
 
                                             'Add mechanical and/or thermal power needs here
                                             ReDim Temp49(1)
@@ -620,7 +620,7 @@ SimulateCostAtNextTimeStep:
                                 End Select
 
                                 'The mult for pumps and valves are set based on the cost group
-                                If .JctType = objtypeJctPump Then
+                                If .JctType = JunctionTypeEnum.PUMP Then
                                     ItemCostMult = 1
                                     ' The pump or valve multiplier is applied only when the object
                                     ' has no cost group for this cost type and full cost info is
@@ -641,7 +641,7 @@ SimulateCostAtNextTimeStep:
                                     ' the current item's value.
                                     CostValueLong += PumpCostValue
                                     TotalJctCost += (PumpCostValue * ItemCostMult)
-                                ElseIf .JctType = objtypeValve Then
+                                ElseIf .JctType = JunctionTypeEnum.VALVE Then
                                     ItemCostMult = 1
                                     If EmptyString(.GetMaxCostGroup(CostTypes(J))) And ShowFullCostInfo() Then ItemCostMult = .GetCostMult(CostTypes(J)) * Convert_To_Decimal(.CostMultUnits)
 

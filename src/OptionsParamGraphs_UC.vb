@@ -66,7 +66,7 @@ Public Class OptionsParamGraphs_UC
         Dim tempCtr As Integer = 0
         ' CheckedIndices still holds the state before this click, so the clicked item is skipped
         ' here and handled separately below.
-        For Each Val In LST_GraphParams.CheckedIndices
+        For Each Val As Integer In LST_GraphParams.CheckedIndices
             If Val <> e.Index Then
                 ' tempCtr is the position within the checked collections, which line up with
                 ' CheckedIndices, so it selects the item's Value and not a list index.

@@ -12,7 +12,7 @@ Friend Class OptionsUnitItems_UC
         ' while the family list is filled.
         LoadFlag = True 'not really sure we need this, since we do not need to do additional computation
         'load subforms,controls etc.
-        Call FillFamilyTypes(LST_UnitFamily)
+        Call FillFamilyTypes(LST_UnitFamily, False, False)
         LoadFlag = False
 
     End Sub

@@ -426,9 +426,9 @@ Partial Friend Class Pipe_Cls
                     GetMDParameterValue = CStr("N/A")
                 ElseIf mvarOptimizeFlag = optOptimizeFlagEnum.optCostGenFlag Then
                     If mvarCostMultUnits = "Percent" Then
-                        GetMDParameterValue = CStr(CommonStrings.ToSTR(Me.GetCostMult()) & "%")
+                        GetMDParameterValue = CStr(CommonStrings.ToSTR(Me.GetCostMult(optobjCostTypeEnum.optobjCostTypeManufacturing)) & "%")
                     Else
-                        GetMDParameterValue = CStr(CommonStrings.ToSTR(Me.GetCostMult()))
+                        GetMDParameterValue = CStr(CommonStrings.ToSTR(Me.GetCostMult(optobjCostTypeEnum.optobjCostTypeManufacturing)))
                     End If
                 Else
                     GetMDParameterValue = CStr("None")

@@ -371,6 +371,19 @@ Partial Friend Class Pipe_Form
 		TXT_ViscosityData.Top = GRD_Fluid.Top + GRD_Fluid.Height + 13
 
 	End Sub
+	Private Sub OPT_FrictionDatabase_Database_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_FrictionDatabase_Database.CheckedChanged
+		CMB_FrictionDatabase.Enabled = True
+		If OPT_FrictionDatabase_Database.Checked Then Call LoadFrictionDatabase()
+	End Sub
+	Private Sub OPT_FrictionDatabase_Unspecified_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_FrictionDatabase_Unspecified.CheckedChanged
+		Dim TempStr As String
+		Call CommonControls.EnableTextBox(TXT_Friction, True, False, False)
+		' The units text is re-selected after the roughness list reloads if it names real units.
+		TempStr = CMB_FrictionUnits.Text
+		Call Pipe_Mod.Load_Roughness_Text(CMB_FrictionType)
+		If UnitsExist(TempStr) Then CMB_FrictionUnits.SelectedIndex = CommonControls.Find_ComboBox_ListIndex(CMB_FrictionUnits, TempStr)
+		CMB_FrictionDatabase.Enabled = False
+	End Sub
 	Private Sub LoadFrictionDatabase()
 		Dim MatIndex As Integer
 		Dim SizeIndex As Integer

@@ -2581,7 +2581,7 @@ Friend Class RawDataSet
 
     Public Function EndOfXDataRounded() As Integer
         ' Example: a maximum x of 50 passes 55 to RoundNumber.
-        Return RoundNumber(1.1 * GetMaxXValue())
+        Return RoundNumber(1.1 * GetMaxXValue(), 1)
     End Function
 
     'This routine reeturns the number of points that have y values greater than the

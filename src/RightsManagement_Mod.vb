@@ -62,7 +62,7 @@ Module RightsManagement_Mod
                                         "You can try to re-open " & AppName & ", or use " &
                                         "the AFTeLicenseManager.exe to determine the license state." & vbCrLf & vbCrLf &
                                         "Error Desription: " & ErrorMessage,, MsgBoxStyle.Critical)
-                    FORMMDI.DeactivateHelperForms()
+                    FORMMDI.DeactivateHelperForms(False)
                     ' QuitCancelled is not consulted here. Application.Exit follows whatever the
                     ' user chose.
                     Call Workspace_Mod.Quit(QuitCancelled, False)
@@ -276,7 +276,7 @@ Module RightsManagement_Mod
         If ViewerVersion = False And ShowMessage Then
             If GeneralDebugFlag = gendebugEnum.gendebugStatup Then Call WriteDebugLineToFile("Loading the startup message form when looking for modules", 0, "", 8)
             LocalMessage = New Cancel_Form
-            Call LocalMessage.ShowStartupMessage(LocalModule)
+            Call LocalMessage.ShowStartupMessage(LocalModule, False)
             LocalMessage.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
             LocalMessage.Show()
         End If

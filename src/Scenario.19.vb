@@ -462,7 +462,7 @@ Partial Friend Class Scenario
             Call ScenarioGSCVariables.CopyArrayFrom(mvarParentGSCVariables)
             With ScenarioGSCVariables
                 For i = 1 To .NumElements
-                    ID = .Value(i)
+                    ID = .Element(i)
                     TempIndex = GSCSettings.GoalSeekManager.GetVariableIndexFromID(ID)
                     If TempIndex > 0 Then
                         GSCSettings.GoalSeekManager.VariableObj(TempIndex).Apply = True
@@ -480,7 +480,7 @@ Partial Friend Class Scenario
             Call ScenarioGSCGoals.CopyArrayFrom(mvarParentGSCGoals)
             With ScenarioGSCGoals
                 For i = 1 To .NumElements
-                    ID = .Value(i)
+                    ID = .Element(i)
                     TempIndex = GSCSettings.GoalSeekManager.GetGoalIndexFromID(ID)
                     If TempIndex > 0 Then
                         GSCSettings.GoalSeekManager.GoalObj(TempIndex).Apply = True

@@ -499,9 +499,9 @@ ChangeJctDeltaTags_Error:
         GroupID = ComponentData.GroupMasterRegistry.GetGroupNameIndex(GroupName, GroupType)
         If GroupID > 0 Then
             thisscenario = ComponentData.ScenarioMgr.GetScenarioIndex(FullPath)
-            ComponentData.GroupMasterRegistry.GroupItem(GroupID).IsUsedInAllScenarios = False
-            ComponentData.GroupMasterRegistry.GroupItem(GroupID).ClearAllScenarios()
-            ComponentData.GroupMasterRegistry.GroupItem(GroupID).AddScenario(thisscenario)
+            ComponentData.GroupMasterRegistry.Group(GroupID).IsUsedInAllScenarios = False
+            ComponentData.GroupMasterRegistry.Group(GroupID).ClearAllScenarios()
+            ComponentData.GroupMasterRegistry.Group(GroupID).AddScenario(thisscenario)
         End If
 
         If PushGroupAccessToChildren Then
@@ -511,7 +511,7 @@ ChangeJctDeltaTags_Error:
                     If .IsScenarioADescendantOf(.Scenario(childscenario).FullPath, FullPath) And
                       Not .Scenario(childscenario).DisconnectedFlag Then
                         .Scenario(childscenario).AddScenarioGroup(GroupDataLine)
-                        ComponentData.GroupMasterRegistry.GroupItem(GroupID).AddScenario(childscenario)
+                        ComponentData.GroupMasterRegistry.Group(GroupID).AddScenario(childscenario)
                     End If
                 Next childscenario
             End With
@@ -540,7 +540,7 @@ ChangeJctDeltaTags_Error:
         GroupID = ComponentData.GroupMasterRegistry.GetGroupNameIndex(GroupName, GroupType)
         If GroupID > 0 Then
             thisscenario = ComponentData.ScenarioMgr.GetScenarioIndex(FullPath)
-            ComponentData.GroupMasterRegistry.GroupItem(GroupID).RemoveScenario(thisscenario)
+            ComponentData.GroupMasterRegistry.Group(GroupID).RemoveScenario(thisscenario)
         End If
 
         If RemoveFromChildren Then
@@ -549,13 +549,13 @@ ChangeJctDeltaTags_Error:
                     If .IsScenarioADescendantOf(.Scenario(childscenario).FullPath, FullPath) And
                       Not .Scenario(childscenario).DisconnectedFlag Then
                         .Scenario(childscenario).DeleteScenarioGroup(GroupName, GroupType, DeleteScenarioChangeLines)
-                        ComponentData.GroupMasterRegistry.GroupItem(GroupID).RemoveScenario(childscenario)
+                        ComponentData.GroupMasterRegistry.Group(GroupID).RemoveScenario(childscenario)
                     End If
                 Next childscenario
             End With
         End If
 
-        If ComponentData.GroupMasterRegistry.GroupItem(GroupID).NumScenarios = 0 And Not ComponentData.GroupMasterRegistry.GroupItem(GroupID).IsUsedInAllScenarios Then
+        If ComponentData.GroupMasterRegistry.Group(GroupID).NumScenarios = 0 And Not ComponentData.GroupMasterRegistry.Group(GroupID).IsUsedInAllScenarios Then
             ComponentData.GroupMasterRegistry.DeleteGroup(GroupName, GroupType)
         End If
 
@@ -614,7 +614,7 @@ ChangeJctDeltaTags_Error:
         If MasterRegistryAction = 3 Then
             ComponentData.GroupMasterRegistry.AddGroup(NewGroupName, GroupType, True)
             MasterNewGroupIndex = ComponentData.GroupMasterRegistry.GetGroupNameIndex(NewGroupName, GroupType)
-            ComponentData.GroupMasterRegistry.GroupItem(MasterNewGroupIndex).ClearAllScenarios
+            ComponentData.GroupMasterRegistry.Group(MasterNewGroupIndex).ClearAllScenarios
             MasterRegistryAction = 2
         End If
 
@@ -624,7 +624,7 @@ ChangeJctDeltaTags_Error:
             Case 1
                 '1 - this scenario changed the name of a saved group - update it in the master list and don't pass down
                 MasterOldGroupIndex = ComponentData.GroupMasterRegistry.GetGroupNameIndex(OldGroupName, GroupType)
-                If MasterOldGroupIndex > 0 Then ComponentData.GroupMasterRegistry.GroupItem(MasterOldGroupIndex).GroupName = NewGroupName
+                If MasterOldGroupIndex > 0 Then ComponentData.GroupMasterRegistry.Group(MasterOldGroupIndex).GroupName = NewGroupName
                 ' Children receive action 0, so the master entry is renamed only here and not
                 ' again for each descendant.
                 MasterRegistryAction = 0
@@ -633,8 +633,8 @@ ChangeJctDeltaTags_Error:
                 thisscenario = ComponentData.ScenarioMgr.GetScenarioIndex(FullPath)
                 MasterOldGroupIndex = ComponentData.GroupMasterRegistry.GetGroupNameIndex(OldGroupName, GroupType)
                 MasterNewGroupIndex = ComponentData.GroupMasterRegistry.GetGroupNameIndex(NewGroupName, GroupType)
-                If MasterOldGroupIndex > 0 Then ComponentData.GroupMasterRegistry.GroupItem(MasterOldGroupIndex).RemoveScenario(thisscenario)
-                If MasterNewGroupIndex > 0 Then ComponentData.GroupMasterRegistry.GroupItem(MasterNewGroupIndex).AddScenario(thisscenario)
+                If MasterOldGroupIndex > 0 Then ComponentData.GroupMasterRegistry.Group(MasterOldGroupIndex).RemoveScenario(thisscenario)
+                If MasterNewGroupIndex > 0 Then ComponentData.GroupMasterRegistry.Group(MasterNewGroupIndex).AddScenario(thisscenario)
             Case 3
                 '3 - this scenario captured data (like change line comparison) on a saved group - it was handled already so don't pass down
         End Select
@@ -764,7 +764,7 @@ ChangeJctDeltaTags_Error:
                                                                              ComponentData.WkspGroups(WkspGroupIndex).GroupType)
             ' This scenario is recorded as a user of every workspace group that is found in the
             ' master registry.
-            If GroupNameIndex > 0 Then ComponentData.GroupMasterRegistry.GroupItem(GroupNameIndex).AddScenario(ComponentData.ScenarioMgr.GetScenarioIndex(FullPath))
+            If GroupNameIndex > 0 Then ComponentData.GroupMasterRegistry.Group(GroupNameIndex).AddScenario(ComponentData.ScenarioMgr.GetScenarioIndex(FullPath))
         Next WkspGroupIndex
 
         ' Without per-scenario general groups, every other scenario gets a matching copy of each

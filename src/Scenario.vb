@@ -457,7 +457,7 @@ Partial Friend Class Scenario
         If MsgIndex < Integer.MaxValue Then
           .ShowYesNoCancelWithArray(InfoMsg, MsgIndex)
         Else
-          .ShowYesNoCancelWithArray(InfoMsg)
+          .ShowYesNoCancelWithArray(InfoMsg, UBound(InfoMsg))
         End If
         ModInfoFormVar.ShowDialog()
         ResponseCode = .ResponseYesorNo
@@ -582,7 +582,7 @@ Partial Friend Class Scenario
         If MsgIndex < Integer.MaxValue Then
           .ShowYesNoCancelWithArray(InfoMsg, MsgIndex)
         Else
-          .ShowYesNoCancelWithArray(InfoMsg)
+          .ShowYesNoCancelWithArray(InfoMsg, UBound(InfoMsg))
         End If
         ModInfoFormVar.ShowDialog()
         ResponseCode = .ResponseYesorNo
@@ -726,7 +726,7 @@ Partial Friend Class Scenario
             NewName = Name.Substring(0, TestIndex)
             ' The scenario index is looked up by FullPath before the rename is applied.
             ScenarioIndex = ComponentData.ScenarioMgr.GetScenarioIndex(FullPath)
-            TestIndex = ComponentData.ScenarioMgr.RenameScenario(ScenarioIndex, NewName)
+            TestIndex = ComponentData.ScenarioMgr.RenameScenario(ScenarioIndex, NewName, False)
             FORMMDI.displayStatus(CommonStrings.GetTrimmedScenarioName(FullPath, "Scenario: "))
           End If
         End If

@@ -309,7 +309,7 @@ Module ScenarioCompare
             For index = 1 To MaxJctIndex
                 JctsToShow.Add(JctObj(index).Number, JctObj(index).Number)
                 If (Not JctParametersToShow.ContainsKey(JctObj(index).JctType)) Then
-                    JctParametersToShow.Add(JctObj(index).JctType, JctObj(index).GetMDParamDictionary(JctObj(index).JctType))
+                    JctParametersToShow.Add(JctObj(index).JctType, JctObj(index).GetMDParamDictionary(JctObj(index).JctType, 0, 0))
                 End If
             Next
             For pindex = 1 To MaxPipeIndex

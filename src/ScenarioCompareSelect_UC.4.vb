@@ -18,7 +18,7 @@ Partial Public Class ScenarioCompareSelect_UC
         Initialize_GRD(GRD_ShowJcts)
 
         '... Sets up major section header in pipes
-        AddCheckBoxGridHeaderSection(GRD_ShowPipes, "Pipes")
+        AddCheckBoxGridHeaderSection(GRD_ShowPipes, "Pipes", 0, 0)
 
         ' Keyed by pipe number so the rows appear in number order. A duplicate number would make
         ' Add throw.
@@ -30,7 +30,7 @@ Partial Public Class ScenarioCompareSelect_UC
 
         '... Enter pipe names into the editor
         For Each Item As KeyValuePair(Of Integer, String) In PipeNames
-            AddCheckBoxGridRow(GRD_ShowPipes, Item.Value, 0, , , , True, CStr(Item.Key))
+            AddCheckBoxGridRow(GRD_ShowPipes, Item.Value, 0, 0, 0, , True, CStr(Item.Key))
         Next Item
 
         '...Initialize the junction type combobox
@@ -45,7 +45,7 @@ Partial Public Class ScenarioCompareSelect_UC
         '... Sets up major section header in junctions
         For Each Item1 As KeyValuePair(Of String, Integer) In JctTypeName
             ' A header is added for every type, even one with no junctions in the model.
-            AddCheckBoxGridHeaderSection(GRD_ShowJcts, Item1.Key)
+            AddCheckBoxGridHeaderSection(GRD_ShowJcts, Item1.Key, 0, 0)
 
             '... Enter junction types
             FoundJcts = New SortedList(Of Integer, String)
@@ -57,7 +57,7 @@ Partial Public Class ScenarioCompareSelect_UC
 
             '... Enter junction names into the editor
             For Each Item2 As KeyValuePair(Of Integer, String) In FoundJcts
-                AddCheckBoxGridRow(GRD_ShowJcts, Item2.Value, 0, , , , True, CStr(Item2.Key))
+                AddCheckBoxGridRow(GRD_ShowJcts, Item2.Value, 0, 0, 0, , True, CStr(Item2.Key))
             Next Item2
         Next Item1
 

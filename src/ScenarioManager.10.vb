@@ -222,7 +222,7 @@ Partial Friend Class ScenarioManager
         ' Objects, output windows and the diagram are cleared before SetScenario fills them for
         ' the new scenario.
         ClearScenarioObjects() 'Clear scenario objects prior to loading new scenario objectss
-        ClearOutputWindows()
+        ClearOutputWindows(False)
         FORMWorkspace.DiagramWS.AFTClear()
 
         FORMMDI.WrkspaceObjProps1.HideData()

@@ -552,7 +552,7 @@ Partial Friend Class ScenarioManager
                     .HideHelp()
                     .Text = "The following pipes had duplicate numbers."
                     .LBL_Header.Text = "Duplicate Pipe Numbers:"
-                    .ShowDataWithList(buttontype:=0, formwidthwhenshowrichtextbox:=0, NewInfoList:=DupObjNames, ShowAsTimerDialog:=True, ShowInfoList:=True)
+                    .ShowDataWithList(0, 0, DupObjNames, True, True)
                     .StartPosition = FormStartPosition.CenterParent
                     .ShowDialog(FORMWorkspace)
                 End With
@@ -646,7 +646,7 @@ Partial Friend Class ScenarioManager
                     .HideHelp()
                     .Text = "The following junctions had duplicate numbers."
                     .LBL_Header.Text = "Duplicate Junction Numbers:"
-                    .ShowDataWithList(buttontype:=0, formwidthwhenshowrichtextbox:=0, NewInfoList:=DupObjNames, ShowAsTimerDialog:=True, ShowInfoList:=True)
+                    .ShowDataWithList(0, 0, DupObjNames, True, True)
                     .StartPosition = FormStartPosition.CenterParent
                     .ShowDialog(FORMWorkspace)
                 End With

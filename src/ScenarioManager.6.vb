@@ -548,7 +548,7 @@ ERRHandler:
     For X = 1 To mvarNumScenarios
       UpdateStatusDisplay = X Mod DisplayInterval = 0
       FORMMDI.displayStatus("Configuring Scenario #" & ToSTR(X) & " of " & ToSTR(mvarNumScenarios))
-      mvarScenario(X).BuildScenarioUDTs()
+      mvarScenario(X).BuildScenarioUDTs(False)
     Next
 
     ' Later status messages show every time.
@@ -564,7 +564,7 @@ ERRHandler:
     ' Any change SetupScenarioGroupsRecursive makes to ModelSavedFlag is undone, so loading alone
     ' does not alter the saved state.
     ModelSavedFlagStored = ModelSavedFlag
-    ScenarioMgr.SetupScenarioGroupsRecursive()
+    ScenarioMgr.SetupScenarioGroupsRecursive(1, 0)
     ModelSavedFlag = ModelSavedFlagStored
 
     Exit Function

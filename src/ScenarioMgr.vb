@@ -32,9 +32,9 @@ Partial Friend Class Scenario
         If (ScenarioIndex = 0) Then
             ' Index 0 reads this scenario's own data; any other index reads through the scenario
             ' held at that index in ScenarioMgr.
-            Call SendDataToReadMod(ReadType:=4)
+            Call SendDataToReadMod(DataType:=4)
         Else
-            Call ComponentData.ScenarioMgr.Scenario(ScenarioIndex).SendDataToReadMod(ReadType:=4)
+            Call ComponentData.ScenarioMgr.Scenario(ScenarioIndex).SendDataToReadMod(DataType:=4)
         End If
 
         '*  Read String Variables
@@ -384,9 +384,9 @@ Partial Friend Class Scenario
 
         '*  Send Data To Read Module
         If (ScenarioIndex = 0) Then
-            Call SendDataToReadMod(ReadType:=-3)
+            Call SendDataToReadMod(DataType:=-3)
         Else
-            Call ComponentData.ScenarioMgr.Scenario(ScenarioIndex).SendDataToReadMod(ReadType:=-3)
+            Call ComponentData.ScenarioMgr.Scenario(ScenarioIndex).SendDataToReadMod(DataType:=-3)
         End If
 
         '*  Read String Variables

@@ -392,7 +392,7 @@ Friend Class ScenarioMgr_Form
             Dim NewScenIndex As Integer = ScenarioMgr.GetScenarioIndex(ScenarioMgr.CurrentPathName)
             If NewScenIndex > 0 Then
                 Call ScenarioMgr.BuildParentData(NewScenIndex)
-                ScenarioMgr.Scenario(NewScenIndex).ResetGroupManagerToScenario(WkspGroups)
+                ScenarioMgr.Scenario(NewScenIndex).ResetGroupManagerToScenario(WkspGroups, True)
             End If
             mvarNeedToReloadScenario = True 'Declare that a new scenario is currently loaded in memory so need to reload the original when the scenario form is closed.
             Cursor.Current = Cursors.Default

@@ -14,7 +14,7 @@ Partial Friend Class Screen_Form
     ''' global saved flag as it was at creation. Later changes to the global flag are not seen here
     ''' unless it is assigned again.
     ''' </summary>
-    Public ModelSavedStateAfterClose As Boolean = GlobalDeclarations.ModelSavedFlag
+    Public ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
 
     ' --- tooltips
     Friend TTController As New DevExpress.Utils.ToolTipController

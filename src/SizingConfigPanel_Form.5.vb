@@ -496,5 +496,42 @@ Partial Class SizingConfigPanel_Form
         CheckForEnableUndo()
     End Sub
 
+    ''' <summary>
+    ''' Marks the model unsaved after a sizing edit. An "erase output required" state is kept.
+    ''' </summary>
+    Friend Sub SetModelSaveFlag()
+        If ModelSavedFlag <> ModelSaveFlagEnum.modelNotSavedEraseOutputRequired Then ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedDoNotEraseOutput
+    End Sub
+
+    Friend ReadOnly Property GetCurrentSizingPanel As sizingpanelButtonsEnum
+        Get
+            Return CurrentButton
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shows the lock state of the page just loaded on the lock button.
+    ''' </summary>
+    Friend Sub SetNavBarLockText(ByVal Locked As Boolean)
+        BTN_Lock.Down = Locked
+    End Sub
+
+    ''' <summary>
+    ''' Stores a page's lock state, shows it on the lock button and marks the model changed.
+    ''' </summary>
+    Friend Sub SetLockStatus(ByVal Panel As Integer, ByVal Locked As Boolean)
+        OptimizationData.PanelLockStatus(Panel) = Locked
+        BTN_Lock.Down = Locked
+        SetModelSaveFlag()
+    End Sub
+
+    ''' <summary>
+    ''' Undo and Redo are enabled only while the sizing lists hold entries.
+    ''' </summary>
+    Friend Sub CheckForEnableUndo()
+        BTN_Undo.Enabled = UndoRedoManager.NumUndoSets(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing) > 0
+        BTN_Redo.Enabled = UndoRedoManager.NumRedoSets(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing) > 0
+    End Sub
+
 
 End Class

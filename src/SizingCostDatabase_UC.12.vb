@@ -118,7 +118,7 @@ Partial Friend Class SizingCostDatabase_UC
                     End If
                 Next
             Case dbObjectTypeEnum.dbPumps
-                Call FillJctArray(ObjSelectEnum.ObjSelectAll, pumps, numPumps, True, -1, jcttyp_PUMP)
+                Call FillJctArray(ObjSelectEnum.ObjSelectAll, pumps, numPumps, True, -1, JunctionTypeEnum.PUMP)
                 ' Unlike the junction branch, a skipped pump still uses up its row number. The
                 ' m-th entry of the 1-based array always maps to grid row m + 1.
                 For m As Integer = 1 To numPumps
@@ -144,7 +144,7 @@ Partial Friend Class SizingCostDatabase_UC
                     End If
 
                     Select Case JctObj(pumps(m)).JctType
-                        Case jcttyp_SCREEN, jcttyp_CV, jcttyp_PUMP, jcttyp_ORIFPLATE
+                        Case jcttyp_SCREEN, jcttyp_CV, JunctionTypeEnum.PUMP, jcttyp_ORIFPLATE
                             offset += 1
                             Continue For
                         Case Else

@@ -125,22 +125,22 @@ Partial Friend Class SizingCostDatabase_UC
 					' False selects the cost-database list; the energy cases below pass True so
 					' the two lists are kept apart.
 					JctObj(JCTIndex(row)).ClearAllCostDBs(False)
-					JctObj(JCTIndex(row)).AddCostDB("%ALL%",,False)
+					JctObj(JCTIndex(row)).AddCostDB("%ALL%", False)
 					
 					For Each ddcIndex As Integer In ddcList
 						
 						JctObj(ddcIndex).ClearAllCostDBs(False)
-						JctObj(ddcIndex).AddCostDB("%ALL%",,False)
+						JctObj(ddcIndex).AddCostDB("%ALL%", False)
 					Next ddcIndex
 				End If
 				
 				If selectedTab = dbObjectTypeEnum.dbJcts Then
 					JctObj(CInteger(GRD_DBAssignments.RowData(row),)).ClearAllCostDBs(False)
-					JctObj(CInteger(GRD_DBAssignments.RowData(row),)).AddCostDB("%ALL%",,False)
+					JctObj(CInteger(GRD_DBAssignments.RowData(row),)).AddCostDB("%ALL%", False)
 					For Each ddcIndex As Integer In ddcList
 						
 						JctObj(ddcIndex).ClearAllCostDBs(False)
-						JctObj(ddcIndex).AddCostDB("%ALL%",,False)
+						JctObj(ddcIndex).AddCostDB("%ALL%", False)
 					Next ddcIndex
 				End If
 				
@@ -185,13 +185,13 @@ Partial Friend Class SizingCostDatabase_UC
 					JctObj(JCTIndex(row)).ClearAllCostDBs(False)
 					
 					For Each entry As String In CostDBs
-						JctObj(JCTIndex(row)).AddCostDB(entry, , False)
+						JctObj(JCTIndex(row)).AddCostDB(entry, False)
 					Next entry
 					
 					For Each ddcIndex As Integer In ddcList
 						JctObj(ddcIndex).ClearAllCostDBs(False)
 						For Each entry As String In CostDBs
-							JctObj(ddcIndex).AddCostDB(entry, , False)
+							JctObj(ddcIndex).AddCostDB(entry, False)
 						Next entry
 					Next ddcIndex
 				End If
@@ -200,13 +200,13 @@ Partial Friend Class SizingCostDatabase_UC
 					JctObj(CInteger(GRD_DBAssignments.RowData(row),)).ClearAllCostDBs(False)
 					
 					For Each entry As String In CostDBs
-						JctObj(CInteger(GRD_DBAssignments.RowData(row),)).AddCostDB(entry, , False)
+						JctObj(CInteger(GRD_DBAssignments.RowData(row),)).AddCostDB(entry, False)
 					Next entry
 					
 					For Each ddcIndex As Integer In ddcList
 						JctObj(ddcIndex).ClearAllCostDBs(False)
 						For Each entry As String In CostDBs
-							JctObj(ddcIndex).AddCostDB(entry, , False)
+							JctObj(ddcIndex).AddCostDB(entry, False)
 						Next entry
 					Next ddcIndex
 				End If
@@ -374,11 +374,11 @@ Partial Friend Class SizingCostDatabase_UC
 			Case dbChangeType.dbAssignEDBAll 'ASSIGN ALL ENERGY database DB
 				If selectedTab = dbObjectTypeEnum.dbPumps Then
 					JctObj(JCTIndex(row)).ClearAllCostDBs(True)
-					JctObj(JCTIndex(row)).AddCostDB("%ALL%", , True)
+					JctObj(JCTIndex(row)).AddCostDB("%ALL%", True)
 					
 					For Each ddcIndex As Integer In ddcList
 						JctObj(ddcIndex).ClearAllCostDBs(True)
-						JctObj(ddcIndex).AddCostDB("%ALL%", , True)
+						JctObj(ddcIndex).AddCostDB("%ALL%", True)
 					Next ddcIndex
 				End If
 				
@@ -386,13 +386,13 @@ Partial Friend Class SizingCostDatabase_UC
 				If selectedTab = dbObjectTypeEnum.dbPumps Then
 					JctObj(JCTIndex(row)).ClearAllCostDBs(True)
 					For Each entry As String In EnergyDBs
-						JctObj(JCTIndex(row)).AddCostDB(entry, , True)
+						JctObj(JCTIndex(row)).AddCostDB(entry, True)
 					Next entry
 					
 					For Each ddcIndex As Integer In ddcList
 						JctObj(ddcIndex).ClearAllCostDBs(True)
 						For Each entry As String In EnergyDBs
-							JctObj(ddcIndex).AddCostDB(entry, , True)
+							JctObj(ddcIndex).AddCostDB(entry, True)
 						Next entry
 					Next ddcIndex
 				End If
@@ -425,7 +425,7 @@ Partial Friend Class SizingCostDatabase_UC
 					If selectRowAllCol Then
 						With JctObj(JCTIndex(row))
 							.ClearAllCostDBs(True)
-							.AddCostDB("%ALL%", , True)
+							.AddCostDB("%ALL%", True)
 						End With
 					End If
 					
@@ -433,7 +433,7 @@ Partial Friend Class SizingCostDatabase_UC
 						If selectRowAllCol Then
 							With JctObj(ddcIndex)
 								.ClearAllCostDBs(True)
-								.AddCostDB("%ALL%", , True)
+								.AddCostDB("%ALL%", True)
 							End With
 						Else
 							JctObj(ddcIndex).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), , True)

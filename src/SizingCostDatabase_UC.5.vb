@@ -107,12 +107,9 @@ Partial Class SizingCostDatabase_UC
 
                                             'cost settings from pipe database
                                             .TextMatrix(.Rows - 1, 2) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial).ToString
-                                            ' Column 5 for pipes calls GetCostMult with no cost
-                                            ' type, unlike pump rows, which pass the operation
-                                            ' type.
                                             .TextMatrix(.Rows - 1, 3) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation).ToString
                                             .TextMatrix(.Rows - 1, 4) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance).ToString
-                                            .TextMatrix(.Rows - 1, 5) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult().ToString
+                                            .TextMatrix(.Rows - 1, 5) = PipeObj(WkspGroups.Group(j).PipeIndex(k)).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeOperation).ToString
 
                                             SetGridCellColor(GRD_DBModify, SystemColors.ControlLight, .Rows - 1, 7, .Rows - 1, 8)
 
@@ -215,7 +212,7 @@ Partial Class SizingCostDatabase_UC
                                         .TextMatrix(.Rows - 1, 2) = PipeObj(j).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial).ToString
                                         .TextMatrix(.Rows - 1, 3) = PipeObj(j).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation).ToString
                                         .TextMatrix(.Rows - 1, 4) = PipeObj(j).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance).ToString
-                                        .TextMatrix(.Rows - 1, 5) = PipeObj(j).GetCostMult().ToString
+                                        .TextMatrix(.Rows - 1, 5) = PipeObj(j).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeOperation).ToString
 
                                         ' Only pipes outside any group get italic radio cells.
                                         ' Grouped member rows are greyed but not italic.
@@ -276,7 +273,7 @@ Partial Class SizingCostDatabase_UC
                                 .TextMatrix(.Rows - 1, 2) = PipeObj(j).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial).ToString
                                 .TextMatrix(.Rows - 1, 3) = PipeObj(j).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation).ToString
                                 .TextMatrix(.Rows - 1, 4) = PipeObj(j).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance).ToString
-                                .TextMatrix(.Rows - 1, 5) = PipeObj(j).GetCostMult().ToString
+                                .TextMatrix(.Rows - 1, 5) = PipeObj(j).GetCostMult(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeOperation).ToString
 
                                 ' The radio pair reflects whether a start year is set: set checks
                                 ' column 8, unset checks column 7. Pipe rows in the grouped

@@ -266,7 +266,7 @@ Partial Friend Class SizingCostDatabase_UC
                 rangeValues(1) = GetRangeStringForModifyGrid(groupRow, dbGRDModifyGeneralColEnum.colUsed_NominalCostDB, dbGRDModifyModifierType.modDuration)
                 .TextMatrix(groupRow, dbGRDModifyGeneralColEnum.colUsed_NominalCostDB) = rangeValues(1)
 
-                For Each val In rangeValues
+                For Each val As String In rangeValues
                     ' Same rule for the nominal columns. A range unchecks Non-Conforming and
                     ' removes the radio checkboxes from both cells.
                     If val.Contains(" - ") Then

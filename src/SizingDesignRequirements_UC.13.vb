@@ -179,7 +179,7 @@ Partial Friend Class SizingDesignRequirements_UC
         With LocalConstraintObject
             ' Only family index 1 is written; each set is handled here as holding a single
             ' constraint.
-            .ConstraintSet(LocalDRIndex).ConstraintType(FamilyIndex:=1) = LocalDRTypeIndex
+            .ConstraintSet(LocalDRIndex).ConstraintIndex(1) = LocalDRTypeIndex
             ' A negative unit type means the parameter has no units, so "None" is stored and no
             ' unit conversion is attempted.
             If .ConstraintSet(LocalDRIndex).ConstraintUnitType(1) < 0 Then

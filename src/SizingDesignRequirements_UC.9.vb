@@ -104,7 +104,7 @@ Partial Friend Class SizingDesignRequirements_UC
             If (ConstraintIndex > 0) Then
                 JctPump(ark).JPump.RemoveConstraint(DesignReqName, ConstraintIndex)
                 ' Called for its side effect; the return value is not used.
-                JctPump(ark).IsJctDefined() ' forces junction to reexamine constraint set
+                JctPump(ark).IsJctDefined(False) ' forces junction to reexamine constraint set
             End If
         Next ark
 
@@ -211,7 +211,7 @@ Partial Friend Class SizingDesignRequirements_UC
             ConstraintIndex = JctControlValve(ark).JControlValve.GetConstraintIndexForJunction(DesignReqName)
             If (ConstraintIndex > 0) Then
                 JctControlValve(ark).JControlValve.RemoveConstraint(DesignReqName, ConstraintIndex)
-                JctControlValve(ark).IsJctDefined() ' forces junction to reexamine constraint sets
+                JctControlValve(ark).IsJctDefined(False) ' forces junction to reexamine constraint sets
             End If
         Next ark
 
@@ -318,7 +318,7 @@ Partial Friend Class SizingDesignRequirements_UC
                 ConstraintIndex = JctObj(ark).SpecificJunctionType.GetConstraintIndexForJunction(DesignReqName)
                 If (ConstraintIndex > 0) Then
                     JctObj(ark).SpecificJunctionType.RemoveConstraint(DesignReqName, ConstraintIndex)
-                    JctObj(ark).IsJctDefined() ' forces junction to reexamine constraint sets
+                    JctObj(ark).IsJctDefined(False) ' forces junction to reexamine constraint sets
                 End If
             End If
         Next ark

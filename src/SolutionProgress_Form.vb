@@ -384,7 +384,7 @@ Friend Class SolutionProgress_Form
         End If
 
         UseTimer = False
-        ExpandAllPanels(FORMOutput.pnlTabs, False)
+        AFTPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, False)
         Me.Close()
     End Sub
     Private Sub BTN_ViewVisualResults_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
@@ -415,7 +415,7 @@ Friend Class SolutionProgress_Form
             VisualOutput.AutoRefresh = olddefimage
         End With
         ActiveFrm = FORMVisual
-        ExpandAllPanels(FORMOutput.pnlTabs, False)
+        AFTPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, False)
         UseTimer = False
     End Sub
 
@@ -436,7 +436,7 @@ Friend Class SolutionProgress_Form
             ViewResults(False, True, True, 0)
         End If
         ActiveFrm = FORMWorkspace
-        ExpandAllPanels(FORMOutput.pnlTabs, False)
+        AFTPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, False)
         UseTimer = False
     End Sub
 
@@ -958,7 +958,7 @@ Friend Class SolutionProgress_Form
             ViewResults(False, True, True, 0)
         End If
         ActiveFrm = FormGraphTabber
-        ExpandAllPanels(FORMOutput.pnlTabs, False)
+        AFTPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, False)
 
     End Sub
 

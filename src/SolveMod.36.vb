@@ -12,7 +12,7 @@ Partial Module SolveMod
 	Friend Function JctIsControlDischargePressurePump(ByVal JctIndex As Integer) As Boolean
 		JctIsControlDischargePressurePump = False
 
-		If JctObj(JctIndex).JctType = cJPUMP Then
+		If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
 			If JctObj(JctIndex).JPump.IsControlDischargePressurePump = True Then
 				If PumpCtrlState(JctIndex) >= 5 Then JctIsControlDischargePressurePump = True
 			End If
@@ -26,7 +26,7 @@ Partial Module SolveMod
 	Friend Function JctIsControlSuctionPressurePump(ByVal JctIndex As Integer) As Boolean
 		JctIsControlSuctionPressurePump = False
 
-		If JctObj(JctIndex).JctType = cJPUMP Then
+		If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
 			If JctObj(JctIndex).JPump.IsControlSuctionPressurePump = True Then
 				If PumpCtrlState(JctIndex) >= 5 Then JctIsControlSuctionPressurePump = True
 			End If
@@ -147,7 +147,7 @@ L0:
                             End If
                         End If
                     End If
-                Case cJTANK
+                Case JunctionTypeEnum.TANK
                     If .NumberOfPipes = 1 Then
                         DP = DP_Jct(JctIndex)
                         ' Above the GetSpecialOutputFlags(0, True) limit, DP is added to or
@@ -261,7 +261,7 @@ L0:
                         IgnoreIteratedPressure1 = True
                         IgnoreIteratedPressure2 = True
                     End If
-                Case cJVALVE
+                Case JunctionTypeEnum.VALVE
                     ' An exit-type valve takes its outlet pressure as the stagnation pressure plus
                     ' pipe 1's DP_Out. Int2 = 0 keeps the inlet side at the plain stagnation
                     ' pressure.
@@ -316,7 +316,7 @@ L0:
                         JctPressOut = PipeObj(Pipe1).OutputPressureStag(JctStatus1)
                         JctPressIn = PipeObj(Pipe2).OutputPressureStag(JctStatus2)
                     End If
-                Case cJSPRAY
+                Case JunctionTypeEnum.SPRAY
                     If .NumOpenLegsAtJct = 1 Then
                         ' The returned index is signed. Its magnitude selects the pipe and its
                         ' sign selects which side receives the DP offset.
@@ -351,7 +351,7 @@ L0:
                         Int2 = 0
                         IgnoreIteratedPressure1 = True
                     End If
-                Case cJPUMP
+                Case JunctionTypeEnum.PUMP
                     ' A pump that is not a flow pump and has no special condition gets its inlet
                     ' pressure from CompressorDP at pipe 1's current flow. Otherwise pipe 2's
                     ' DP_In is subtracted.
@@ -362,7 +362,7 @@ L0:
                         JctPressOut = .OutputPressureStag
                         JctPressIn = .OutputPressureStag - DP_In(Pipe2)
                     End If
-                Case cJRELIEF2
+                Case JunctionTypeEnum.RELIEF_VALVE
                     Select Case .JReliefValve.ValveType
                         Case 1
                             JctStatus1 = FindPipeEndpoint(Pipe1, JctIndex)
@@ -516,7 +516,7 @@ L0:
                 Case 11
                     TIn = .OutputTemperatureStag
                     TOut = TIn
-                Case cJTANK 'Follow upstream or downstream depending on tank type:
+                Case JunctionTypeEnum.TANK 'Follow upstream or downstream depending on tank type:
                     'Reversible flow does not mean that temperature is reversed..
                     If JctObj(JctIndex).JTank.TankType = 2 AndAlso XTSEnabled = True AndAlso FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                         TIn = GetSpecialOutputFlags(3, False)
@@ -656,11 +656,11 @@ L0:
 
         With JctObj(JctIndex)
             JctType = .JctType
-            If JctType = cJVALVE Then
+            If JctType = JunctionTypeEnum.VALVE Then
                 If .JValve.ExitType = -1 Then
                     Return True
                 End If
-            ElseIf JctType = cJRELIEF2 Then
+            ElseIf JctType = JunctionTypeEnum.RELIEF_VALVE Then
                 Select Case .JReliefValve.ValveType
                     Case 2
                         Return True
@@ -676,7 +676,7 @@ L0:
                     Return True
                 End If
             Else
-                If JctType = cJPUMP Then
+                If JctType = JunctionTypeEnum.PUMP Then
                     If JctObj(JctIndex).JPump.SubmergedPump = -1 Then
                         Return True
                     End If
@@ -701,11 +701,11 @@ L0:
             IsKnownFlow = True
         ElseIf JctIsFCV(JctIndex) Then
             IsKnownFlow = True
-        ElseIf JctObj(JctIndex).JctType = cJSPRAY Then
+        ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.SPRAY Then
             If SprayJctIsOpen(JctIndex, False) = False And (JctObj(JctIndex).NumOpenLegsAtJct = 1) Then
                 IsKnownFlow = True
             End If
-        ElseIf JctObj(JctIndex).JctType = cJRELIEF2 Then
+        ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE Then
             Select Case JctObj(JctIndex).JReliefValve.ValveType
                 Case 1, 2
                     If JctObj(JctIndex).GetJctState() = jctstatusEnum.jctstatusClosed Then
@@ -720,7 +720,7 @@ L0:
 		'This function returns the true case if the final stage of a defined pressure for the specified
 		'junction has been determined.
         With JctObj(JctIndex)
-            If .JctType = cJTANK Then
+            If .JctType = JunctionTypeEnum.TANK Then
                 If .JTank.IsReferencePressure = True Then Return True
             ElseIf .JctType = 4 Then
                 Return True
@@ -730,14 +730,14 @@ L0:
                 Return True
             ' The open state is required here for every exit type, although Is_Exit_Type itself
             ' tests it only for relief type 3.
-            ElseIf .GetJctState = jctstatusEnum.jctstatusOpen And ((.JctType = cJVALVE And Is_Exit_Type(JctIndex) = True) Or (.JctType = cJOVALVE And Is_Exit_Type(JctIndex)) Or (.JctType = cJRELIEF2 And ReliefValveType(JctIndex) = 2) Or (.JctType = cJRELIEF2 And ReliefValveType(JctIndex) = 3 And .NumOpenLegsAtJct = 1)) Then
+            ElseIf .GetJctState = jctstatusEnum.jctstatusOpen And ((.JctType = JunctionTypeEnum.VALVE And Is_Exit_Type(JctIndex) = True) Or (.JctType = cJOVALVE And Is_Exit_Type(JctIndex)) Or (.JctType = JunctionTypeEnum.RELIEF_VALVE And ReliefValveType(JctIndex) = 2) Or (.JctType = JunctionTypeEnum.RELIEF_VALVE And ReliefValveType(JctIndex) = 3 And .NumOpenLegsAtJct = 1)) Then
                 Return True
             ' Order matters here. The tank, type 4, type 28, reference-pressure and exit checks
             ' above return before this test. ModelStatus therefore only blocks the spray, PRV, PSV
             ' and controlled-pump cases below.
             ElseIf .ModelStatus <> 0 Then
                 Return False
-            ElseIf .JctType = cJSPRAY And .NumOpenLegsAtJct = 1 Then
+            ElseIf .JctType = JunctionTypeEnum.SPRAY And .NumOpenLegsAtJct = 1 Then
                 Return True
             ElseIf JctIsPRV(JctIndex) = True Then
                 Return True
@@ -758,8 +758,8 @@ L0:
         With JctObj(JctIndex)
             ' Tanks additionally need KnownInitialConditions, while types 3, 4 and spray are
             ' always known. Any exit type is also known.
-            If .JctType = 3 Or .JctType = cJTANK Or .JctType = 4 Or .JctType = cJSPRAY Then
-                If .JctType = cJTANK Then
+            If .JctType = 3 Or .JctType = JunctionTypeEnum.TANK Or .JctType = 4 Or .JctType = JunctionTypeEnum.SPRAY Then
+                If .JctType = JunctionTypeEnum.TANK Then
                     If .JTank.KnownInitialConditions Then
                         Return True
                     Else

@@ -74,16 +74,16 @@ Partial Module SolveMod
             End With
         Next JctIndex
 
-        If NumberOfComponentTypes(objtypePump) > 0 Then
+        If NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0 Then
 
             'Increment accumulated volume flows from pump curve calculation.
 
             NumComps = 0
             ' Comp is 1-based and sized to the pump count. The pump arrays below are filled in
             ' this same JctIndex order.
-            ReDim Comp(NumberOfComponentTypes(objtypePump))
+            ReDim Comp(NumberOfComponentTypes(JunctionTypeEnum.PUMP))
             For JctIndex = 1 To MaxJctIndex
-                If JctObj(JctIndex).JctType = objtypePump Then
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
                     NumComps = NumComps + 1
                     Comp(NumComps) = JctIndex
                 End If
@@ -110,7 +110,7 @@ Partial Module SolveMod
             ' would receive another pump's values.
             Index = 0
             For JctIndex = 1 To MaxJctIndex
-                If JctObj(JctIndex).JctType = objtypePump Then
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
                     With JctObj(JctIndex).JPump
                         Index = Index + 1
                         .OutputMassFlowAcc = .OutputMassFlowAcc + MassFlowArray(Index) * DeltaTime
@@ -137,18 +137,18 @@ Partial Module SolveMod
             Next JctIndex
         End If
 
-        If NumberOfComponentTypes(objtypeValve) + NumberOfComponentTypes(objtypeControlValve) + NumberOfComponentTypes(objtypeCheckValve) + NumberOfComponentTypes(objtypeReliefValve) + NumberOfComponentTypes(objtypeThreeWayValve) > 0 Then
+        If NumberOfComponentTypes(JunctionTypeEnum.VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.THREE_WAY_VALVE) > 0 Then
 
             NumComps = 0
             ' Three-way valves are counted twice because each one contributes two entries to Comp.
-            ReDim Comp(NumberOfComponentTypes(objtypeValve) + NumberOfComponentTypes(objtypeControlValve) + NumberOfComponentTypes(objtypeCheckValve) + NumberOfComponentTypes(objtypeReliefValve) + 2 * NumberOfComponentTypes(objtypeThreeWayValve))
+            ReDim Comp(NumberOfComponentTypes(JunctionTypeEnum.VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) + 2 * NumberOfComponentTypes(JunctionTypeEnum.THREE_WAY_VALVE))
 
             For JctIndex = 1 To MaxJctIndex
                 Select Case JctObj(JctIndex).JctType
-                    Case objtypeValve, objtypeControlValve, objtypeCheckValve, objtypeReliefValve
+                    Case JunctionTypeEnum.VALVE, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE
                         NumComps = NumComps + 1
                         Comp(NumComps) = JctIndex
-                    Case objtypeThreeWayValve
+                    Case JunctionTypeEnum.THREE_WAY_VALVE
                         NumComps = NumComps + 1
                         Comp(NumComps) = JctIndex
                         NumComps = NumComps + 1
@@ -172,35 +172,35 @@ Partial Module SolveMod
             For JctIndex = 1 To MaxJctIndex
                 Select Case JctObj(JctIndex).JctType
 
-                    Case objtypeValve
+                    Case JunctionTypeEnum.VALVE
                         With JctObj(JctIndex).JValve
                             Index = Index + 1
                             .OutputMassFlowAcc = .OutputMassFlowAcc + MassFlowArray(Index) * DeltaTime
                             .OutputVolFlowAcc = .OutputVolFlowAcc + VolFlowArray(Index) * DeltaTime
                         End With
 
-                    Case objtypeControlValve
+                    Case JunctionTypeEnum.CONTROL_VALVE
                         With JctObj(JctIndex).JControlValve
                             Index = Index + 1
                             .OutputMassFlowAcc = .OutputMassFlowAcc + MassFlowArray(Index) * DeltaTime
                             .OutputVolFlowAcc = .OutputVolFlowAcc + VolFlowArray(Index) * DeltaTime
                         End With
 
-                    Case objtypeCheckValve
+                    Case JunctionTypeEnum.CHECK_VALVE
                         With JctObj(JctIndex).JCheckValve
                             Index = Index + 1
                             .OutputMassFlowAcc = .OutputMassFlowAcc + MassFlowArray(Index) * DeltaTime
                             .OutputVolFlowAcc = .OutputVolFlowAcc + VolFlowArray(Index) * DeltaTime
                         End With
 
-                    Case objtypeReliefValve
+                    Case JunctionTypeEnum.RELIEF_VALVE
                         With JctObj(JctIndex).JReliefValve
                             Index = Index + 1
                             .OutputMassFlowAcc = .OutputMassFlowAcc + MassFlowArray(Index) * DeltaTime
                             .OutputVolFlowAcc = .OutputVolFlowAcc + VolFlowArray(Index) * DeltaTime
                         End With
 
-                    Case objtypeThreeWayValve
+                    Case JunctionTypeEnum.THREE_WAY_VALVE
                         With JctObj(JctIndex).JThreeWayValve
                             Index = Index + 1
                             .OutputMassFlowAcc1 = .OutputMassFlowAcc1 + MassFlowArray(Index) * DeltaTime
@@ -214,12 +214,12 @@ Partial Module SolveMod
 
         End If
 
-        If NumberOfComponentTypes(objtypeHeatExchanger) > 0 Then
+        If NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH) > 0 Then
 
             NumComps = 0
-            ReDim Comp(NumberOfComponentTypes(objtypeHeatExchanger))
+            ReDim Comp(NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH))
             For JctIndex = 1 To MaxJctIndex
-                If JctObj(JctIndex).JctType = objtypeHeatExchanger Then
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.HEAT_EXCH Then
                     NumComps = NumComps + 1
                     Comp(NumComps) = JctIndex
                 End If
@@ -235,7 +235,7 @@ Partial Module SolveMod
 
             Index = 0
             For JctIndex = 1 To MaxJctIndex
-                If JctObj(JctIndex).JctType = objtypeHeatExchanger Then
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.HEAT_EXCH Then
                     With JctObj(JctIndex).JHeatExch
                         Index = Index + 1
                         .OutputMassFlowAcc = .OutputMassFlowAcc + MassFlowArray(Index) * DeltaTime
@@ -284,7 +284,7 @@ Partial Module SolveMod
         NumParams = 0
 
 		' Three-way valves count twice here to match the two entries they get in Comp.
-		TotalComps = NumberOfComponentTypes(objtypeValve) + NumberOfComponentTypes(objtypeControlValve) + NumberOfComponentTypes(objtypeReliefValve) + NumberOfComponentTypes(objtypeCheckValve) + 2 * NumberOfComponentTypes(objtypeThreeWayValve)
+		TotalComps = NumberOfComponentTypes(JunctionTypeEnum.VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + 2 * NumberOfComponentTypes(JunctionTypeEnum.THREE_WAY_VALVE)
 		If TotalComps = 0 Then Exit Sub
 		If Not IsCurrentScenarioOutputDisplayed() Then Exit Sub
 

@@ -24,7 +24,7 @@ Partial Module SolveMod
         Dim TextArray As List(Of StringBuilder)
 
         Dim ParamIDNum As Integer
-        Dim NumComps As Integer = ComponentData.NumberOfComponentTypes(objtypePump)
+        Dim NumComps As Integer = ComponentData.NumberOfComponentTypes(JunctionTypeEnum.PUMP)
         If NumComps = 0 Then Exit Sub
         If Not IsCurrentScenarioOutputDisplayed() Then Exit Sub
 
@@ -76,7 +76,7 @@ Partial Module SolveMod
         For i As Integer = 1 To GlobalDeclarations.MaxJctIndex
             Dim SumRow As Integer = JctIndexFromRow(i)
             With GlobalDeclarations.JctObj(SumRow)
-                If .ShowInOutput And (.JctType = objtypePump) Then
+                If .ShowInOutput And (.JctType = JunctionTypeEnum.PUMP) Then
                     NumPumps = NumPumps + 1
                     Jstart(NumPumps) = SumRow
                     JPumpNum(NumPumps) = GlobalDeclarations.JctObj(SumRow).Number

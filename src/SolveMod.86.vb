@@ -68,7 +68,7 @@ Partial Module SolveMod
                 If JctObj(Jct).GSCDesignVariableDirty Then
 
                     Select Case JctObj(Jct).JctType
-                        Case jtypJunction
+                        Case JunctionTypeEnum.BRANCH
                             With .JBranch
                                 TempValue = JctObj(Jct).FlowJct
 
@@ -94,7 +94,7 @@ Partial Module SolveMod
                                     If Not SpeedJctChange Then FlowJctChange = True
                                 End If
                             End With
-                        Case jtypTank
+                        Case JunctionTypeEnum.TANK
                             With .JTank
                                 TanksExist = True
                                 Found = False
@@ -123,7 +123,7 @@ Partial Module SolveMod
                                     JctObj(Jct).OutputTemperatureStag = TemperatureLimit(JctObj(Jct).OutputTemperatureStag)
                                 End If
                             End With
-                        Case jtypSetFlow
+                        Case JunctionTypeEnum.FLOW_KNOWN
                             With .JFlowKnown
                                 ' Position 1 reverses the sign of the given flow. For example,
                                 ' FlowSolver 5 gives FlowJct -5.
@@ -158,7 +158,7 @@ Partial Module SolveMod
                                     JctObj(Jct).OutputTemperatureStatic = TemperatureLimit(Temperature_InFlowPipe(Jct))
                                 End If
                             End With
-                        Case jtypSetPress
+                        Case JunctionTypeEnum.PRESSURE_KNOWN
                             With .JPresKnown
                                 JctObj(Jct).OutputPressureStag = .PressureSolver
                                 ' The static pressure is set only when the source is not
@@ -171,7 +171,7 @@ Partial Module SolveMod
                             End With
                         ' These junction types have no design-variable data to refresh here.
                         Case jtypHGL, jtypEGL, jtypBPV
-                        Case jtypValve
+                        Case JunctionTypeEnum.VALVE
                             With .JValve
                                 Select Case .LossType
                                     Case 0
@@ -214,7 +214,7 @@ Partial Module SolveMod
                                     SpecialStatusChange = True
                                 End If
                             End With
-                        Case jtypCtrlValve
+                        Case JunctionTypeEnum.CONTROL_VALVE
                             With .JControlValve
                                 Select Case .ValveType
                                     Case 0
@@ -265,7 +265,7 @@ Partial Module SolveMod
                                         JctConstant(Jct, 0) = .PressureControlSolver
                                 End Select
                             End With
-                        Case jtypCheckValve
+                        Case JunctionTypeEnum.CHECK_VALVE
                             With .JCheckValve
                                 Select Case .LossType
                                     Case 0
@@ -291,7 +291,7 @@ Partial Module SolveMod
                                 End Select
                             End With
                         Case jtypRegen
-                        Case jtypOrifice
+                        Case JunctionTypeEnum.ORIFICE
                             With .JOrifice
                                 ' Orifice types 0 and 1 always use the area-ratio K form, whatever
                                 ' the loss type.
@@ -342,7 +342,7 @@ Partial Module SolveMod
                             With .JHeatExch
                                 JctConstant(Jct, 0) = .LossValue(diaChangeEnum.diaSolver) / JctObj(Jct).BaseAreaRatio() ^ 2 * .LossMultiplierValue
                             End With
-                        Case jtypSpray
+                        Case JunctionTypeEnum.SPRAY
                             With .JSpray
                                 If .LossType = 0 Then
                                     SprayHoleArea = .CdASolver
@@ -615,7 +615,7 @@ Partial Module SolveMod
                     End If
                 End If
 
-                If JctObj(Jct).JctType = jtypCtrlValve Then
+                If JctObj(Jct).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                     If JctObj(Jct).ModelStatus = 11 Then SpecialValveChange = True
                 End If
             End With
@@ -683,7 +683,7 @@ Partial Module SolveMod
         If SpecialJctExists Then
             For Jct = 1 To MaxJctIndex
 
-                If JctObj(Jct).JctType = jtypSpray And JctDVCounted(Jct) Then
+                If JctObj(Jct).JctType = JunctionTypeEnum.SPRAY And JctDVCounted(Jct) Then
 
                     With JctObj(Jct).JSpray
                         If JctObj(Jct).JctEqnNumber Then

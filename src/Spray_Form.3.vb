@@ -434,7 +434,7 @@ Private Sub GRD_Constants_AfterEdit(eventSender As Object, eventArgs As C1.Win.C
                 ' actually changed, which keeps a units choice the user already made.
                 If FormJctObj.SpecificJunctionType.FlowType <> NewGridComboIndex Then
                     FormJctObj.SpecificJunctionType.FlowType = NewGridComboIndex
-                    Dim FlowUnits As String = GetConstantGridFlowUnits_RENVEVIAInternal(FormJctObj.SpecificJunctionType.FlowType, "")
+                    Dim FlowUnits As String = GetConstantGridFlowUnits_AFTInternal(FormJctObj.SpecificJunctionType.FlowType, "")
                     Dim FlowUnitsCustomDisplay As String = GetConstantGridFlowUnits_CustomDisplay(FormJctObj.SpecificJunctionType.FlowType, FlowUnits)
                     ' The display text goes into the row directly below the flow type row, so the
                     ' flow units row must always follow it in the grid.
@@ -446,14 +446,14 @@ Private Sub GRD_Constants_AfterEdit(eventSender As Object, eventArgs As C1.Win.C
                 DisplaySpecWinCurveData(Me, FormJctObj, 2)
                 DisplaySpecWinCurveData(Me, FormJctObj, 3)
             Case Is = GlobalDeclarations.GridDataType.gridDataTypeFlowUnits
-                Dim FlowUnits As String = GetConstantGridFlowUnits_RENVEVIAInternal(FormJctObj.SpecificJunctionType.FlowType, .Text)
+                Dim FlowUnits As String = GetConstantGridFlowUnits_AFTInternal(FormJctObj.SpecificJunctionType.FlowType, .Text)
                 FormJctObj.SpecificJunctionType.FlowUnits = FlowUnits
                 DisplaySpecWinCurveData(Me, FormJctObj, 2)
             Case Is = GlobalDeclarations.GridDataType.gridDataTypePressureParameter
             Case Is = GlobalDeclarations.GridDataType.gridDataTypePressureUnits
                 ' The pressure units are read against the pressure type already stored; no branch
                 ' in this handler changes that type.
-                Dim PressureUnits As String = GetConstantGridPressureUnits_RENVEVIAInternal(FormJctObj.SpecificJunctionType.PressureType, True, .Text)
+                Dim PressureUnits As String = GetConstantGridPressureUnits_AFTInternal(FormJctObj.SpecificJunctionType.PressureType, True, .Text)
                 FormJctObj.SpecificJunctionType.PressureUnits = PressureUnits
                 DisplaySpecWinCurveData(Me, FormJctObj, 2)
             ' This case must stay after the exact matches above. Every row at or past the

@@ -405,14 +405,14 @@ Partial Friend Class Spray_Form
                 ' two Y groups hold the subsonic and sonic CdA columns.
                 .ClearAllTransientData(i, False)
 
-                .JctRawData(i).ResetNumYGroups(2)
+                .TransientData(i).ResetNumYGroups(2)
                 Select Case i
                     Case 0
-                        .JctRawData(i).TransferDataFromGrid(Me.GRD_TransientData_FirstTransient, 1, 2, 1, 0)
+                        .TransientData(i).TransferDataFromGrid(Me.GRD_TransientData_FirstTransient, 1, 2, 1, 0)
                         ' Both Checked and Indeterminate convert to True here.
                         .RepeatTransient(i) = CBool(Me.CHK_RepeatTransient_FirstTransient.CheckState)
                     Case 1
-                        .JctRawData(i).TransferDataFromGrid(Me.GRD_TransientData_SecondTransient, 1, 2, 1, 0)
+                        .TransientData(i).TransferDataFromGrid(Me.GRD_TransientData_SecondTransient, 1, 2, 1, 0)
                         .RepeatTransient(i) = CBool(Me.CHK_RepeatTransient_SecondTransient.CheckState)
                 End Select
             Next i
@@ -444,21 +444,21 @@ Partial Friend Class Spray_Form
                     Else
                         s = Me.CMB_FlowAreaUnits.Text
                     End If
-                    .JctRawData(0).YUnits(1) = s
-                    .JctRawData(1).YUnits(1) = s
-                    .JctRawData(0).YUnits(2) = s
-                    .JctRawData(1).YUnits(2) = s
+                    .TransientData(0).YUnits(1) = s
+                    .TransientData(1).YUnits(1) = s
+                    .TransientData(0).YUnits(2) = s
+                    .TransientData(1).YUnits(2) = s
                 Else
-                    .JctRawData(0).YUnits(1) = "None"
-                    .JctRawData(1).YUnits(1) = "None"
-                    .JctRawData(0).YUnits(2) = "None"
-                    .JctRawData(1).YUnits(2) = "None"
+                    .TransientData(0).YUnits(1) = "None"
+                    .TransientData(1).YUnits(1) = "None"
+                    .TransientData(0).YUnits(2) = "None"
+                    .TransientData(1).YUnits(2) = "None"
                 End If
             Else
-                .JctRawData(0).YUnits(1) = "Percent"
-                .JctRawData(1).YUnits(1) = "Percent"
-                .JctRawData(0).YUnits(2) = "Percent"
-                .JctRawData(1).YUnits(2) = "Percent"
+                .TransientData(0).YUnits(1) = "Percent"
+                .TransientData(1).YUnits(1) = "Percent"
+                .TransientData(0).YUnits(2) = "Percent"
+                .TransientData(1).YUnits(2) = "Percent"
             End If
 
             For i = 0 To 1
@@ -533,7 +533,7 @@ Partial Friend Class Spray_Form
                         ' When neither transient has data points, the special condition is reset
                         ' to 0. Global edit is excluded so that a blank grid does not overwrite
                         ' every edited junction.
-                        If .JctRawData(0).NumDataPoints = 0 And .JctRawData(1).NumDataPoints = 0 Then .TransientSpecialCondition = 0
+                        If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then .TransientSpecialCondition = 0
                     End If
             End Select
 

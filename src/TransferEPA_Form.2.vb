@@ -50,7 +50,7 @@ Partial Friend Class TransferEPA_Form
                             Next
                             ' An ID with letters gets a generated number later. Otherwise the
                             ' ID itself is the number.
-                            If HasAlphaCharacters(s(0)) Then
+                            If EPANetFile.HasAlphaCharacters(s(0)) Then
                                 JCTList.Add(s(0))
                             Else
                                 ' CDbl raises an error for a non-numeric ID. CInt rounds, so a
@@ -70,7 +70,7 @@ Partial Friend Class TransferEPA_Form
                             For i = 0 To s.Length - 1
                                 s(i) = s(i).Trim
                             Next
-                            If HasAlphaCharacters(s(0)) Then
+                            If EPANetFile.HasAlphaCharacters(s(0)) Then
                                 PIPEList.Add(s(0))
                             Else
                                 If CDbl(s(0)) > maxPID Then maxPID = CInt(s(0))
@@ -130,7 +130,7 @@ Partial Friend Class TransferEPA_Form
                                 Next
                                 Dim jtext As String
                                 Dim jbranch As Integer
-                                If HasAlphaCharacters(s(0)) Then
+                                If EPANetFile.HasAlphaCharacters(s(0)) Then
                                     ' A last field longer than two characters becomes the
                                     ' junction text without its first character. For example,
                                     ' ";Main" gives "Main". Otherwise the text is "Branch "
@@ -170,7 +170,7 @@ Partial Friend Class TransferEPA_Form
                                 For i = 0 To s.Length - 1
                                     s(i) = s(i).Trim
                                 Next
-                                If Not HasAlphaCharacters(s(0)) Then
+                                If Not EPANetFile.HasAlphaCharacters(s(0)) Then
                                     epa_file.AddReservoir(CInt(s(0)), CDbl(s(1)), 0)
                                 Else
                                     ' Reservoir text IDs were numbered in the first pass along
@@ -199,7 +199,7 @@ Partial Friend Class TransferEPA_Form
                                         pattern = s(7)
                                     End If
                                 End If
-                                If Not HasAlphaCharacters(s(0)) Then
+                                If Not EPANetFile.HasAlphaCharacters(s(0)) Then
                                     epa_file.AddTank(CInt(s(0)), CDbl(s(1)), CDbl(s(2)), CDbl(s(3)), CDbl(s(4)), CDbl(s(5)), CDbl(s(6)), pattern)
                                 Else
                                     Dim branch As Integer = JCTDictionary(s(0))
@@ -248,18 +248,18 @@ Partial Friend Class TransferEPA_Form
                                 ' A text end node must already be in JCTDictionary, either
                                 ' from the first pass or from a pump or valve listed earlier.
                                 ' Otherwise a KeyNotFoundException ends the import.
-                                If HasAlphaCharacters(s(1)) Then
+                                If EPANetFile.HasAlphaCharacters(s(1)) Then
                                     fromN = JCTDictionary(s(1))
                                 Else
                                     fromN = CInt(s(1))
                                 End If
-                                If HasAlphaCharacters(s(2)) Then
+                                If EPANetFile.HasAlphaCharacters(s(2)) Then
                                     toN = JCTDictionary(s(2))
                                 Else
                                     toN = CInt(s(2))
                                 End If
                                 ' A numeric pump ID is used as its own number.
-                                If Not HasAlphaCharacters(s(0)) Then
+                                If Not EPANetFile.HasAlphaCharacters(s(0)) Then
                                     epa_file.AddPump(CInt(s(0)), fromN, toN, pattern, s(0), s(1), s(2))
                                 Else
                                     ' A text pump ID draws a number from the junction counter
@@ -303,19 +303,19 @@ Partial Friend Class TransferEPA_Form
                                 Dim toN As Integer
                                 ' The end nodes are resolved the same way as for pumps. A text
                                 ' ID that is not in JCTDictionary raises an error.
-                                If HasAlphaCharacters(s(1)) Then
+                                If EPANetFile.HasAlphaCharacters(s(1)) Then
                                     fromN = JCTDictionary(s(1))
                                 Else
                                     fromN = CInt(s(1))
                                 End If
-                                If HasAlphaCharacters(s(2)) Then
+                                If EPANetFile.HasAlphaCharacters(s(2)) Then
                                     toN = JCTDictionary(s(2))
                                 Else
                                     toN = CInt(s(2))
                                 End If
 
                                 Dim jtext As String = "Pipe " & s(0)
-                                If Not HasAlphaCharacters(s(0)) Then
+                                If Not EPANetFile.HasAlphaCharacters(s(0)) Then
                                     Dim pbranch As Integer = CInt(s(0))
                                     epa_file.AddPipe(pbranch, fromN, toN, CDbl(s(3)), CDbl(s(4)), CDbl(s(5)), CDbl(s(6)), status, False, False, jtext, s(0), s(1), s(2))
                                 Else
@@ -363,18 +363,18 @@ Partial Friend Class TransferEPA_Form
 
                                 Dim fromN As Integer
                                 Dim toN As Integer
-                                If HasAlphaCharacters(s(1)) Then
+                                If EPANetFile.HasAlphaCharacters(s(1)) Then
                                     fromN = JCTDictionary(s(1))
                                 Else
                                     fromN = CInt(s(1))
                                 End If
-                                If HasAlphaCharacters(s(2)) Then
+                                If EPANetFile.HasAlphaCharacters(s(2)) Then
                                     toN = JCTDictionary(s(2))
                                 Else
                                     toN = CInt(s(2))
                                 End If
 
-                                If Not HasAlphaCharacters(s(0)) Then
+                                If Not EPANetFile.HasAlphaCharacters(s(0)) Then
                                     epa_file.AddValve(CInt(s(0)), fromN, toN, CDbl(s(3)), CDbl(s(5)), vt, s(0), s(1), s(2))
                                 Else
                                     ' Text valve IDs take numbers from the junction counter,
@@ -396,7 +396,7 @@ Partial Friend Class TransferEPA_Form
                                 For i = 0 To s.Length - 1
                                     s(i) = s(i).Trim
                                 Next
-                                If Not HasAlphaCharacters(s(0)) Then
+                                If Not EPANetFile.HasAlphaCharacters(s(0)) Then
                                     epa_file.AddEmitter(CInt(s(0)), CDbl(s(1)))
                                 Else
                                     ' A text emitter ID must name a node already in
@@ -463,7 +463,7 @@ Partial Friend Class TransferEPA_Form
                                 For i = 0 To s.Length - 1
                                     s(i) = s(i).Trim
                                 Next
-                                If Not HasAlphaCharacters(s(0)) Then
+                                If Not EPANetFile.HasAlphaCharacters(s(0)) Then
                                     epa_file.AddCoord(CInt(s(0)), CDbl(s(1)), CDbl(s(2)), s(0))
                                 Else
                                     ' Text IDs not in JCTDictionary have their coordinates
@@ -572,7 +572,7 @@ Partial Friend Class TransferEPA_Form
                                 For i = 0 To s.Length - 1
                                     s(i) = s(i).Trim
                                 Next
-                                If Not HasAlphaCharacters(s(0)) Then
+                                If Not EPANetFile.HasAlphaCharacters(s(0)) Then
                                     epa_file.AddVertex(CInt(s(0)), CDbl(s(1)), CDbl(s(2)))
                                 Else
                                     ' Vertex IDs are looked up as pipes first and then as

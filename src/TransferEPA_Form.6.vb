@@ -16,6 +16,7 @@ Partial Friend Class TransferEPA_Form
         'Declares the data structures to store the imported EPA info in
         '// Storage for a list of all pipes, pumps, tanks, etc.
         Friend ScalingFactor As Single
+        Friend Property cancel As Boolean
         '// built-in scaling factor, originally set to one or ten...sometimes more, changed later to be user defined.
 
         '***********************************************************************************************************
@@ -295,12 +296,12 @@ Partial Friend Class TransferEPA_Form
         Public Sub AddReservoir(NumberIn As Integer, HeadIn As Double, Optional HeadPatternIn As Integer = 0)
             ReDim Preserve reservoirs(UBound(reservoirs) + 1)
             reservoirs(UBound(reservoirs)) = New EPA_Reservoir
-            reservoirs(UBound(reservoirs)).setReservoir(NumberIn, HeadIn, HeadPatternIn)
+            reservoirs(UBound(reservoirs)).setReservoir(NumberIn, HeadIn, HeadPatternIn, "")
         End Sub
         Public Sub AddTank(NumberIn As Integer, BottomIn As Double, InitIn As Double, MinWIn As Double, MaxWIn As Double, DiameterIn As Double, MinVolIn As Double, Optional CurveID As String = "")
             ReDim Preserve tanks(UBound(tanks) + 1)
             tanks(UBound(tanks)) = New EPA_Tank
-            tanks(UBound(tanks)).setTank(NumberIn, BottomIn, InitIn, MinWIn, MaxWIn, DiameterIn, MinVolIn, CurveID)
+            tanks(UBound(tanks)).setTank(NumberIn, BottomIn, InitIn, MinWIn, MaxWIn, DiameterIn, MinVolIn, CurveID, "")
         End Sub
         Public Sub AddValve(NumberIn As Integer, StartIn As Integer, EndIn As Integer, DiameterIn As Double, ValveSettingIn As Double, Optional ValveTypeIn As EPA_ValveTypes = EPA_ValveTypes.FCV, Optional NameIn As String = "", Optional StartNodeNameIn As String = "", Optional EndNodeNameIn As String = "")
             '                      PRVs              PSVs            PBVs              FCVs              TCVs            GPVs

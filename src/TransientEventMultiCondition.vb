@@ -34,7 +34,7 @@ Friend Class TransientEventMultiCondition
 		Me.Oper = Oper
 		Me.Events = New List(Of String)
 
-		For Each val In Events
+		For Each val As String In Events
 			Me.Events.Add(val)
 		Next
 	End Sub

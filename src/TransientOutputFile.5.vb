@@ -83,7 +83,7 @@ Partial Friend Class TransientOutputFile
         NumParamsPerPump = 0
         ' Sized before the count check, so with no pumps every slot reads 0.
         ReDim PumpParamRecOrder(55)
-        NumPumpsInFile = ComponentData.NumberOfComponentTypes(objtypePump)
+        NumPumpsInFile = ComponentData.NumberOfComponentTypes(JunctionTypeEnum.PUMP)
         If NumPumpsInFile > 0 Then
             For Pcnt = 1 To 55
                 IncludeData = False
@@ -113,7 +113,7 @@ Partial Friend Class TransientOutputFile
         ReDim ValveParamRecOrder(31)
         ' Each rupture item adds two to the valve count, so a model with 3 valves and 1 rupture
         ' item stores 5 valve blocks per step.
-        NumValvesInFile = ComponentData.NumberOfComponentTypes(objtypeValve) + ComponentData.NumberOfComponentTypes(objtypeCV) + ComponentData.NumberOfComponentTypes(objtypeCheckValve) + ComponentData.NumberOfComponentTypes(objtypeStrainer) + (2 * ComponentData.NumberOfComponentTypes(objtypeRupture))
+        NumValvesInFile = ComponentData.NumberOfComponentTypes(JunctionTypeEnum.VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.SCREEN_LOSS) + (2 * ComponentData.NumberOfComponentTypes(objtypeRupture))
         If NumValvesInFile > 0 Then
             For Pcnt = 1 To 31
                 IncludeData = False
@@ -139,7 +139,7 @@ Partial Friend Class TransientOutputFile
         'Heat Exchanger
         NumParamsPerHex = 0
         ReDim HexParamRecOrder(25)
-        NumHexsInFile = ComponentData.NumberOfComponentTypes(objtypeHX)
+        NumHexsInFile = ComponentData.NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH)
         If NumHexsInFile > 0 Then
             For Pcnt = 1 To 25
                 IncludeData = False
@@ -165,7 +165,7 @@ Partial Friend Class TransientOutputFile
         'Tanks
         NumParamsPerTank = 0
         ReDim TankParamRecOrder(16)
-        NumTanksInFile = ComponentData.NumberOfComponentTypes(objtypeTank)
+        NumTanksInFile = ComponentData.NumberOfComponentTypes(JunctionTypeEnum.TANK)
         If NumTanksInFile > 0 Then
             For Pcnt = 1 To 16
                 IncludeData = False

@@ -541,7 +541,7 @@ Partial Friend Class UserOptions_Form
 
         ' CheckForAtleastOne yields a family index when that family has no unit selected. A
         ' negative value means every family passed.
-        FamilyIndex = CheckForAtleastOne()
+        FamilyIndex = CheckForAtleastOne(-1)
 
         If FamilyIndex >= 0 Then
 
@@ -620,7 +620,7 @@ Partial Friend Class UserOptions_Form
                 UpdateTimeLabelTooltip(SCADAFileTimeType.eSCADA_LastPeriod)
                 UpdateTimeFormatting()
                 UpdateTimeLabelSize(SCADAFileTimeType.eSCADA_LastPeriod)
-                ViewResults(givenSimTime:=False, BuildAllOutput:=False, ReLoadOutput:=True, ComputeSinglePeriod:=-1)
+                ViewResults(False, False, True, -1)
                 ArrangeFormOutput()
 
                 'remove the graphs from the graph form window that are dependent on the output data

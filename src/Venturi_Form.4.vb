@@ -18,7 +18,7 @@ Partial Friend Class Venturi_Form
                         Dim FlowUnitsRENVEVIAInternal, FlowUnitsCustomDisp As String
 
                         FormJctObj.SpecificJunctionType.FlowType = NewGridComboIndex
-                        FlowUnitsRENVEVIAInternal = GetConstantGridFlowUnits_RENVEVIAInternal(FormJctObj.SpecificJunctionType.FlowType, "")
+                        FlowUnitsRENVEVIAInternal = GetConstantGridFlowUnits_AFTInternal(FormJctObj.SpecificJunctionType.FlowType, "")
                         FlowUnitsCustomDisp = GetConstantGridFlowUnits_CustomDisplay(FormJctObj.SpecificJunctionType.FlowType, FlowUnitsRENVEVIAInternal)
                         ' The units cell sits directly below the flow parameter row (Row + 1).
                         ' After a flow type change it is refreshed from the internal units string,
@@ -34,7 +34,7 @@ Partial Friend Class Venturi_Form
                 Case GlobalDeclarations.GridDataType.gridDataTypeFlowUnits
                     Dim FlowUnitsRENVEVIAInternal As String
 
-                    FlowUnitsRENVEVIAInternal = GetConstantGridFlowUnits_RENVEVIAInternal(FormJctObj.SpecificJunctionType.FlowType, .Text)
+                    FlowUnitsRENVEVIAInternal = GetConstantGridFlowUnits_AFTInternal(FormJctObj.SpecificJunctionType.FlowType, .Text)
                     FormJctObj.SpecificJunctionType.FlowUnits = FlowUnitsRENVEVIAInternal
                     DisplaySpecWinCurveData(Me, FormJctObj, 2)
 
@@ -44,7 +44,7 @@ Partial Friend Class Venturi_Form
                 Case GlobalDeclarations.GridDataType.gridDataTypePressureUnits
                     Dim PressureUnitsRENVEVIAInternal As String
 
-                    PressureUnitsRENVEVIAInternal = GetConstantGridPressureUnits_RENVEVIAInternal(FormJctObj.SpecificJunctionType.PressureType, True, .Text)
+                    PressureUnitsRENVEVIAInternal = GetConstantGridPressureUnits_AFTInternal(FormJctObj.SpecificJunctionType.PressureType, True, .Text)
                     FormJctObj.SpecificJunctionType.PressureUnits = PressureUnitsRENVEVIAInternal
                     DisplaySpecWinCurveData(Me, FormJctObj, 2)
 

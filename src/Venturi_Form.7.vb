@@ -282,7 +282,7 @@ Partial Friend Class Venturi_Form
             ' IsLoadingUnits is held around the refill of the unit combo so that its change
             ' handling can tell a reload from a user choice.
             IsLoadingUnits = True
-            LoadInitialPressureUnits(PressureType.Head, CMB_InitialPressureUnits, False)
+            LoadInitialPressureUnits(0, CMB_InitialPressureUnits, False)
             IsLoadingUnits = False
             ValidateControlInputs()
         End If
@@ -290,7 +290,7 @@ Partial Friend Class Venturi_Form
     Private Sub OPT_InitialPressure_Pressure_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_InitialPressure_Pressure.CheckedChanged
         If OPT_InitialPressure_Pressure.Checked Then
             IsLoadingUnits = True
-            LoadInitialPressureUnits(PressureType.Pressure, CMB_InitialPressureUnits, False)
+            LoadInitialPressureUnits(1, CMB_InitialPressureUnits, False)
             IsLoadingUnits = False
             ValidateControlInputs()
 

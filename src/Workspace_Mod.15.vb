@@ -631,7 +631,7 @@ Partial Module Workspace_Mod
             Vw.GridStyle = Northwoods.Go.GoViewGridStyle.None
         Else
 
-            Vw.GridStyle = AFTDiagram.DradaVanStyle.dotGrid
+            Vw.GridStyle = Northwoods.Go.GoViewGridStyle.Dot
             ' A major line every second cell, drawn 2 wide.
             Vw.GridMajorLineWidth = 2
             Vw.GridMajorLineFrequency = New System.Drawing.Size(2, 2)

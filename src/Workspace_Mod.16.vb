@@ -454,7 +454,7 @@ Partial Module Workspace_Mod
                 Dim rdSet As New RawDataSet
                 Dim cFrom As Integer = 1
                 rdSet.ParseDataSetData(RawDataLine(FoundAtIndex), cFrom, True)
-                DataChanged = RawDataManager.Item(SetIndex).HasDataChanged(rdSet)
+                DataChanged = RawDataManager.RawDataSet(SetIndex).HasDataChanged(rdSet)
 
                 rdSet = Nothing
             End If
@@ -466,7 +466,7 @@ Partial Module Workspace_Mod
                 SetIndex = RawDataManager.CreateRawDataSet(RawDataNewKey(FoundAtIndex))
 
                 Dim cFrom As Integer = 1
-                ComponentData.RawDataManager.Item(SetIndex).ParseDataSetData(RawDataLine(FoundAtIndex), cFrom, True)
+                ComponentData.RawDataManager.RawDataSet(SetIndex).ParseDataSetData(RawDataLine(FoundAtIndex), cFrom, True)
             Else
                 ' Unchanged data reuses the existing set, so merging identical data adds no
                 ' duplicate set.
@@ -512,7 +512,7 @@ Partial Module Workspace_Mod
         ' until both indexes are 0.
         Do While FORMWorkspace.WorkspaceJctIndex + FORMWorkspace.WorkspacePipeIndex > 0
 
-            Cursor.Current = Cursors.WaitCursor
+            System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
             If FORMWorkspace.WorkspaceJctIndex > 0 Then
                 If FORMMDI.PrimaryWindowActive = PrimaryWindowEnum.WORKSPACE_WINDOW Then

@@ -334,7 +334,7 @@ Partial Module Workspace_Mod
                                 If Not Graph.GraphAnnotationUI.RefreshGraph Then
                                     'Nope generate the graph
                                     With Graph.GraphAnnotationUI
-                                        CommonControls.FormatGraphVisualsBestFit(.Chart)
+                                        CommonControls.FormatGraphVisualsBestFit(.Chart, True)
                                     End With
                                     Graph.GraphAnnotationUI.ApplyProperties()
                                 End If

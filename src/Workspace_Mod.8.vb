@@ -42,7 +42,7 @@ Partial Module Workspace_Mod
         End If
         JctType = JctObj(FORMWorkspace.WorkspaceJctIndex).JctType
         Select Case JctObj(FORMWorkspace.WorkspaceJctIndex).JctType
-            Case objtypeJctAreaChange  ' area change junction
+            Case JunctionTypeEnum.AREA_CHANGE  ' area change junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to an " &
                                         "Area Change junction. Move unwanted pipes"
@@ -50,7 +50,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New AreaChange_Form()
                 End If
-            Case objtypeJctBranch
+            Case JunctionTypeEnum.BRANCH
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "Branch junction. Move unwanted pipes"
@@ -58,7 +58,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New Branch_Form()
                 End If
-            Case objtypeJctCheckValve
+            Case JunctionTypeEnum.CHECK_VALVE
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "Check Valve junction. Please move extra pipes"
@@ -66,7 +66,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New CheckValve_Form
                 End If
-            Case objtypeJctControlValve 'control valve
+            Case JunctionTypeEnum.CONTROL_VALVE 'control valve
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "Control Valve junction. Move unwanted pipes"
@@ -74,7 +74,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New ControlValve_Form()
                 End If
-            Case objtypeJctDeadEnd    ' dead end junction
+            Case JunctionTypeEnum.DEAD_END    ' dead end junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipe may be connected to a " &
                                         "Dead End junction. Move unwanted pipes"
@@ -83,7 +83,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New Deadend_Form
                 End If
-            Case objtypeJctElbow     ' 90 degree bend junction
+            Case JunctionTypeEnum.ELBOW     ' 90 degree bend junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "90 Degree Bend junction. Move unwanted pipes"
@@ -91,7 +91,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New Bend_Form()
                 End If
-            Case objtypeJctFlowKnownNode     'assigned flow junction
+            Case JunctionTypeEnum.FLOW_KNOWN     'assigned flow junction
                 ' More than one pipe is refused only while Position is below flowknownDownstream.
                 ' At or beyond that position the form opens whatever the pipe count.
                 If NumPipes > 1 And JctObj(FORMWorkspace.WorkspaceJctIndex).JFlowKnown.Position < flowknownDownstream Then
@@ -100,7 +100,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New AssignedFlow_Form()
                 End If
-            Case objtypeJctGeneralComponent 'general component junction
+            Case JunctionTypeEnum.GENCOMP 'general component junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "General Component"
@@ -109,7 +109,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New GeneralComponent_Form()
                 End If
-            Case objtypeJctHeatExchanger     'heat exchanger junction
+            Case JunctionTypeEnum.HEAT_EXCH     'heat exchanger junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "Heat Exchanger junction. Move unwanted pipes"
@@ -117,7 +117,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New HeatExchanger_Form()
                 End If
-            Case objtypeJctOrifice ' orifice junction
+            Case JunctionTypeEnum.ORIFICE ' orifice junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to an " &
                                         "Orifice junction. Move unwanted pipes"
@@ -125,20 +125,20 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New Orifice_Form
                 End If
-            Case objtypeJctPressure  'assigned pressure junction
+            Case JunctionTypeEnum.PRESSURE_KNOWN  'assigned pressure junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to an" &
                                         " Assigned Pressure junction. Move unwanted pipes off of junction."
                 Else
                     JctForm = New AssignedPressure_Form()
                 End If
-            Case objtypeJctPump     ' compressor/fan junction
+            Case JunctionTypeEnum.PUMP     ' compressor/fan junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a Compressor/Fan junction. Please move unwanted pipes off of junction."
                 Else
                     JctForm = New Pump_Form
                 End If
-            Case objtypeJctReliefValve  ' relief valve junction
+            Case JunctionTypeEnum.RELIEF_VALVE  ' relief valve junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "Relief Valve junction. Please move extra pipes"
@@ -149,14 +149,14 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New ReliefValve_Form()
                 End If
-            Case objtypeJctTank  ' tank junction
+            Case JunctionTypeEnum.TANK  ' tank junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a"
                     Message &= " Tank junction. Move unwanted pipes off of junction."
                 Else
                     JctForm = New Tank_Form()
                 End If
-            Case objtypeJctScreen  'screen junction
+            Case JunctionTypeEnum.SCREEN_LOSS  'screen junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "Screen junction. Move unwanted pipes"
@@ -164,7 +164,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New Screen_Form
                 End If
-            Case objtypeJctSeparator ' separator junction
+            Case JunctionTypeEnum.SEPARATOR_JCT ' separator junction
                 ' The internal-separator limit of 2 is tested first and applies even when
                 ' MaxNumPipes is higher. For example, with MaxNumPipes = 3 and 3 pipes connected,
                 ' an internal separator is still refused.
@@ -177,14 +177,14 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New Separator_Form
                 End If
-            Case objtypeJctSprayDischarge 'spray discharge node junction
+            Case JunctionTypeEnum.SPRAY 'spray discharge node junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a"
                     Message &= " Spray Discharge junction. Move unwanted pipes off of junction."
                 Else
                     JctForm = New Spray_Form()
                 End If
-            Case objtypeJctTeeWye 'tee/wye junction 
+            Case JunctionTypeEnum.TEE_AND_WYE 'tee/wye junction 
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of 3 pipes may be connected to " &
                                         "Tee/Wye junction. Move unwanted pipes"
@@ -200,7 +200,7 @@ Partial Module Workspace_Mod
                         JctForm = New TeeWye_Form("")
                     End If
                 End If
-            Case objtypeJctValve ' valve node junction
+            Case JunctionTypeEnum.VALVE ' valve node junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "Valve junction. Move extra pipes"
@@ -211,7 +211,7 @@ Partial Module Workspace_Mod
                 Else
                     JctForm = New Valve_Form()
                 End If
-            Case objtypeJctVenturi 'venturi node junction
+            Case JunctionTypeEnum.VENTURI 'venturi node junction
                 If NumPipes > JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes Then
                     Message = "A maximum of " & ToSTR(JctObj(FORMWorkspace.WorkspaceJctIndex).MaxNumPipes) & " pipes may be connected to a " &
                                         "Venturi junction. Move unwanted pipes"
@@ -448,7 +448,7 @@ Partial Module Workspace_Mod
 
         SwitchAndDeleteImage(jct)
         ' A morphing junction has its tag deleted with MarkOnly False where an ordinary
-        ' deletion passes.
+        ' deletion passes True.
         If MorphingJct Then
             JctTagRegister.DeleteTag(JctObj(jct).Number, ScenarioMgr.CurrentPathName, False)
         Else
@@ -466,7 +466,7 @@ Partial Module Workspace_Mod
                 ' A pump holds a raw-data reference for each configuration, numbered 1 to
                 ' NumConfigs. A count of 0 removes nothing, and configurations with an empty file
                 ' name are skipped.
-                Case objtypeJctPump
+                Case JunctionTypeEnum.PUMP
                     With .JPump
                         Dim ConfigNum As Integer
                         For ConfigNum = 1 To .NumConfigs

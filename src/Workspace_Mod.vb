@@ -59,7 +59,7 @@ Partial Module Workspace_Mod
         FORMMenus.tb_View_ShowObjectStatus.Pressed = False
         ' An empty model, with no pipes and no junctions, reports not all defined.
         If MaxPipeIndex + MaxJctIndex > 0 Then tmpAllDefined = True Else tmpAllDefined = False
-        PrevStatus = FORMMDI(IsModelUndefined)
+        PrevStatus = FORMMDI(ChecklistEnum.checkListDefinePipesJcts)
 
         ' The loop does not stop at the first undefined object, so every pipe and junction is
         ' checked.
@@ -118,7 +118,7 @@ Partial Module Workspace_Mod
             sc1 = ScenarioMgr.GetScenarioIndex(scenFileName)
             If sc1 = 0 Then Exit Do
             With ScenarioMgr.Scenario(sc1)
-                sc = .FindObjIndexInScenarioList(JunctionObj, JctNumber, 0, False)
+                sc = .FindObjIndexInScenarioList(objtypesEnum.objtypeJct, JctNumber, 0, False)
                 If sc > -1 Then
                     AncestorHasData = True
                     Exit Do
@@ -134,7 +134,7 @@ Partial Module Workspace_Mod
                 If .IsScenarioADescendantOf(.Scenario(ii).FullPath, .CurrentPathName) Then
                     HasDescendants = True
 
-                    sc = .Scenario(ii).FindObjIndexInScenarioList(JunctionObj, JctNumber, 0, True)
+                    sc = .Scenario(ii).FindObjIndexInScenarioList(objtypesEnum.objtypeJct, JctNumber, 0, True)
                     If sc > -1 Then
                         ChildHasData = True
                         Exit For
@@ -233,9 +233,9 @@ Partial Module Workspace_Mod
                                         ' Entries are joined with vbCrLf between them only. The
                                         ' trailing line break is added when the block is written.
                                         If Count = 1 Then
-                                            RawDataListString.Append(RawDataManager.RawDataSets(rx).BuildDataSetData(True))
+                                            RawDataListString.Append(RawDataManager.RawDataSet(rx).BuildDataSetData(True))
                                         Else
-                                            RawDataListString.Append(vbCrLf & RawDataManager.RawDataSets(rx).BuildDataSetData(True))
+                                            RawDataListString.Append(vbCrLf & RawDataManager.RawDataSet(rx).BuildDataSetData(True))
                                         End If
                                     End If
                                 End If
@@ -247,9 +247,9 @@ Partial Module Workspace_Mod
                             If rx > 0 Then
                                 Count += 1
                                 If Count = 1 Then
-                                    RawDataListString.Append(RawDataManager.RawDataSets(rx).BuildDataSetData(True))
+                                    RawDataListString.Append(RawDataManager.RawDataSet(rx).BuildDataSetData(True))
                                 Else
-                                    RawDataListString.Append(vbCrLf & RawDataManager.RawDataSets(rx).BuildDataSetData(True))
+                                    RawDataListString.Append(vbCrLf & RawDataManager.RawDataSet(rx).BuildDataSetData(True))
                                 End If
                             End If
                         End If
@@ -568,7 +568,7 @@ Partial Module Workspace_Mod
                     PipeObj(.PipeIndex(ip)).WkspLinkPipeColor = Color.Gold
                 Next ip
             End With
-            FORMWorkspace.LBL_ColoredPipes.Caption = "Pipes Colored by Common Size Group: " & ComponentData.WkspGroups(ModeFlag).GroupName() & " (" & ComponentData.WkspGroups(ModeFlag).NumPipes() & " pipes)"
+            FORMWorkspace.LBL_ColoredPipes.Caption = "Pipes Colored by Common Size Group: " & ComponentData.WkspGroups(ModeFlag).GroupName & " (" & ComponentData.WkspGroups(ModeFlag).NumPipes() & " pipes)"
             FORMWorkspace.LBL_ColoredPipes.Visibility = BarItemVisibility.Always
         End If
 

@@ -225,7 +225,7 @@ Public Class Distribution
                 If String.IsNullOrEmpty(RawListString) Then Return False
                 Dim strings = RawListString.Split(";"c)
                 If strings.Length <= 1 Then Return False
-                For Each val In strings
+                For Each val As String In strings
                     Dim foo As Single
                     If Not Single.TryParse(val, foo) Then Return False
                 Next
@@ -264,7 +264,7 @@ Public Class Distribution
             If RawListString IsNot Nothing Then
                 Dim strings = RawListString.Split(";"c)
                 Dim ret = New List(Of Single)
-                For Each val In strings
+                For Each val As String In strings
                     Dim foo As Single
                     If Single.TryParse(val, foo) Then
                         ret.Add(foo)

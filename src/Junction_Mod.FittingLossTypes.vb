@@ -97,4 +97,38 @@ Partial Module Junction_Mod
         Return "Valve, " & T
     End Function
 
+    ''' <summary>
+    ''' Name of an equivalent-length elbow type (equivLengthLossTypeElbowEnum).
+    ''' </summary>
+    Friend Function EquivLengthLossTypeText_Elbows(ByVal LossType As Integer) As String
+        Select Case LossType
+            Case equivLengthLossTypeElbowEnum.equivLengthLossTypeElbow45 : Return "45 deg Elbow"
+            Case equivLengthLossTypeElbowEnum.equivLengthLossTypeElbow90Standard : Return "90 deg Standard Elbow"
+            Case equivLengthLossTypeElbowEnum.equivLengthLossTypeElbow90LR : Return "90 deg Long Radius Elbow"
+            Case equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUser : Return "User Specified"
+        End Select
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Name of an equivalent-length valve type (equivLengthLossTypeValveEnum).
+    ''' </summary>
+    Friend Function EquivLengthLossTypeText_Valves(ByVal LossType As Integer) As String
+        Select Case LossType
+            Case equivLengthLossTypeValveEnum.equivLengthLossTypeValveButterfly : Return "Butterfly Valve"
+            Case equivLengthLossTypeValveEnum.equivLengthLossTypeValveGate : Return "Gate Valve"
+            Case equivLengthLossTypeValveEnum.equivLengthLossTypeValveSwingCheck : Return "Swing Check Valve"
+            Case equivLengthLossTypeValveEnum.equivLengthLossTypeValveUser : Return "User Specified"
+        End Select
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Name of an equivalent-length tee type (equivLengthLossTypeTeeEnum).
+    ''' </summary>
+    Friend Function EquivLengthLossTypeText_Tees(ByVal LossType As Integer) As String
+        If LossType = equivLengthLossTypeTeeEnum.equivLengthLossTypeTee90Branch Then Return "Tee, Flow Turned 90 deg"
+        Return ""
+    End Function
+
 End Module
