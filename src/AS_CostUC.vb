@@ -286,8 +286,7 @@ Partial Friend Class AS_CostUC
         OldCostSettings.CopyMeFrom(CostData.CostInfo)
 
         LoadOptControlDefaults(OptimizationData, _
-                True, _
-                showprogress:=False)
+                True)
 
         Load_OptimizationData()
 

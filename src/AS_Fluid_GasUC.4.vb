@@ -252,17 +252,17 @@ Partial Friend Class AS_Fluid_GasUC
             If .SelectedIndex < 0 Then
                 LBL_Z.Enabled = False
                 TXT_Z.Text = ""
-                CommonControls.EnableTextBox(TXT_Z, False, True, UserEntry:=False)
+                CommonControls.EnableTextBox(TXT_Z, False, True)
             Else
                 ' The Z box is editable only for the Value_of_Z option. Any other choice, or no
                 ' selection, clears and disables it.
                 If Not (.RENVEVIAListSelectedValue = ECompressibilityFactor.Value_of_Z) Then
                     LBL_Z.Enabled = False
                     TXT_Z.Text = ""
-                    CommonControls.EnableTextBox(TXT_Z, False, True, UserEntry:=False)
+                    CommonControls.EnableTextBox(TXT_Z, False, True)
                 Else
                     LBL_Z.Enabled = True
-                    CommonControls.EnableTextBox(TXT_Z, True, False, UserEntry:=False)
+                    CommonControls.EnableTextBox(TXT_Z, True, False)
                     ' During load the Z box is not focused or prefilled from ProjectFluid(1).Z.
                     ' Load_SystemData fills it from CompressibilityFactorUser instead.
                     If Not (LoadFlag) Then

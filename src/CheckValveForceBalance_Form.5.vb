@@ -356,6 +356,24 @@ Partial Public Class CheckValveForceBalance_Form
     End Sub
 
     ''' <summary>
+    ''' Loads fresh copies of the diagram layers for the valve type (swing or translating) and
+    ''' orientation (horizontal, vertical or a specified angle), since UpdateValvePicture draws into
+    ''' the base images. A layer with no picture for that type or orientation is left Nothing.
+    ''' </summary>
+    Private Sub SetValveBitmaps()
+        Dim Prefix As String = "CheckValve_ForceBalance_" & If(OPT_SwingCheck.Checked, "Swing_", "Translating_") &
+            If(OPT_ValveOrientation_Vertical.Checked, "Vertical", If(OPT_ValveOrientation_SpecifyAngle.Checked, "Custom", "Horizontal"))
+        Dim Layer = Function(Suffix As String) CType(My.Resources.ResourceManager.GetObject(Prefix & Suffix), System.Drawing.Bitmap)
+        DiagBase = Layer("") : DiagBaseRefs = Layer("_Refs")
+        DiagLength = Layer("_Length") : DiagArea = Layer("_Area") : DiagWeight = Layer("_Weight")
+        DiagInertia = Layer("_Inertia") : DiagTheta = Layer("_Theta") : DiagSpring = Layer("_Spring")
+        DiagTorqueForce = Layer(If(OPT_SwingCheck.Checked, "_Torque", "_Force")) : DiagAlpha = Layer("_Alpha")
+        DiagSpringInputs = Layer("_SpringInputs")
+        DiagBaseCW = Layer("_CW") : DiagCWRefs = Layer("_CW_Refs") : DiagWeightCW = Layer("_CW_Weight")
+        DiagBeta = Layer("_CW_Angle") : DiagInertiaCW = Layer("_CW_Inertia") : DiagLengthCW = Layer("_CW_Length")
+    End Sub
+
+    ''' <summary>
     ''' Draws onto the base bitmap in this order: spring inputs, reference marks, then one highlight
     ''' overlay, so the highlight lies on top.
     ''' </summary>

@@ -63,7 +63,7 @@ Partial Module Units_Mod
 
             'Check Junction Data
             Select Case JctObj(JctIndex).JctType
-                Case OBJ_AREA_CHANGE
+                Case JunctionTypeEnum.AREA_CHANGE
                     With JctObj(JctIndex).JAreaChange
                         CheckAndSetUnits(.RestrictedAreaUnits, UnitTypeArea, UnitType(UnitTypeArea), _
                             return_code)
@@ -71,7 +71,7 @@ Partial Module Units_Mod
                              "Jct #" & JctNum & " CdA " & JctObj(JctIndex).JAreaChange.RestrictedAreaUnits
                     End With
 
-                Case OBJ_BRANCH
+                Case JunctionTypeEnum.BRANCH
                     With JctObj(JctIndex).JBranch
                         ' The flow, pressure and loss helpers take ErrLocation and a label
                         ' directly. No return_code is tested after them in this routine.
@@ -94,7 +94,7 @@ Partial Module Units_Mod
 
                     End With
 
-                Case OBJ_CONTROL_VALVE
+                Case JunctionTypeEnum.CONTROL_VALVE
                     With JctObj(JctIndex).JControlValve
                         ' Boil-off valves control on flow. Every other control valve type has its
                         ' control units checked as a pressure.
@@ -114,7 +114,7 @@ Partial Module Units_Mod
                 Case OBJ_FINAL_RUN
                     'no units
 
-                Case OBJ_ELBOW
+                Case JunctionTypeEnum.ELBOW
                     With JctObj(JctIndex).JElbow
                         CheckAndSetUnits(.RestrictedAreaUnits, UnitTypeArea, UnitType(UnitTypeArea), _
                             return_code)
@@ -122,7 +122,7 @@ Partial Module Units_Mod
                              "Jct #" & JctNum & " CdA " & JctObj(JctIndex).JElbow.RestrictedAreaUnits
                     End With
 
-                Case OBJ_FLOW_KNOWN
+                Case JunctionTypeEnum.FLOW_KNOWN
                     With JctObj(JctIndex).JFlowKnown
                         CheckFlowUnits(JctIndex, .FlowType, .FlowUnits, UnitType, "Assigned Flow", ErrLocation)
 
@@ -133,7 +133,7 @@ Partial Module Units_Mod
 
                     End With
 
-                Case OBJ_GEN_COMP
+                Case JunctionTypeEnum.GENCOMP
                     With JctObj(JctIndex).JGenComp
 
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
@@ -146,7 +146,7 @@ Partial Module Units_Mod
 
                     End With
 
-                Case OBJ_HEAT_EXCH
+                Case JunctionTypeEnum.HEAT_EXCH
                     With JctObj(JctIndex).JHeatExch
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
                             .FlowUnits, UnitType, ErrLocation)
@@ -186,7 +186,7 @@ Partial Module Units_Mod
                         End If
                     End With
 
-                Case OBJ_CHECK_VALVE
+                Case JunctionTypeEnum.CHECK_VALVE
                     With JctObj(JctIndex).JCheckValve
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
                             .FlowUnits, UnitType, ErrLocation)
@@ -197,7 +197,7 @@ Partial Module Units_Mod
                              "Jct #" & JctNum & " CdA " & JctObj(JctIndex).JCheckValve.RestrictedAreaUnits
                     End With
 
-                Case OBJ_RELIEF_VALVE
+                Case JunctionTypeEnum.RELIEF_VALVE
                     With JctObj(JctIndex).JReliefValve
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
                             .FlowUnits, UnitType, ErrLocation)
@@ -232,7 +232,7 @@ Partial Module Units_Mod
                              "Jct #" & JctNum & " CdA " & JctObj(JctIndex).JCheckValve.RestrictedAreaUnits
                     End With
 
-                Case OBJ_ORIFICE
+                Case JunctionTypeEnum.ORIFICE
                     With JctObj(JctIndex).JOrifice
 
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
@@ -268,7 +268,7 @@ Partial Module Units_Mod
                              "Jct #" & JctNum & " CdA " & JctObj(JctIndex).JOrifice.RestrictedAreaUnits
                     End With
 
-                Case OBJ_PRES_KNOWN
+                Case JunctionTypeEnum.PRESSURE_KNOWN
                     With JctObj(JctIndex).JPresKnown
                         CheckAndSetUnits(.PressureUnits, UnitTypePressure, UnitType(UnitTypePressure), _
                             return_code)
@@ -287,7 +287,7 @@ Partial Module Units_Mod
 
                     End With
 
-                Case OBJ_PUMP
+                Case JunctionTypeEnum.PUMP
                     With JctObj(JctIndex).JPump
                         ' DesignFlowHeadUnits changes meaning with PumpType: volumetric flow, mass
                         ' flow, pressure rise or length (head). A PumpType not listed here skips
@@ -374,7 +374,7 @@ Partial Module Units_Mod
 
                 ' Tank depth, surface pressure, density and temperature units are all checked
                 ' unconditionally.
-                Case OBJ_TANK
+                Case JunctionTypeEnum.TANK
                     With JctObj(JctIndex).JTank
                         CheckAndSetUnits(.DepthUnits, UnitTypeLength, UnitType(UnitTypeLength), _
                             return_code)
@@ -396,7 +396,7 @@ Partial Module Units_Mod
 
                     End With
 
-                Case OBJ_SCREEN
+                Case JunctionTypeEnum.SCREEN_LOSS
                     With JctObj(JctIndex).JScreen
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
                             .FlowUnits, UnitType, ErrLocation)
@@ -412,7 +412,7 @@ Partial Module Units_Mod
                              "Jct #" & JctNum & " CdA " & .RestrictedAreaUnits
                     End With
 
-                Case OBJ_SPRAY_PND
+                Case JunctionTypeEnum.SPRAY
                     With JctObj(JctIndex).JSpray
 
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
@@ -436,7 +436,7 @@ Partial Module Units_Mod
                 Case OBJ_FINAL_JUNCTION
                     'no units
 
-                Case OBJ_VALVE
+                Case JunctionTypeEnum.VALVE
                     With JctObj(JctIndex).JValve
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
                             .FlowUnits, UnitType, ErrLocation)
@@ -457,7 +457,7 @@ Partial Module Units_Mod
                              "Jct #" & JctNum & " CdA " & JctObj(JctIndex).JValve.RestrictedAreaUnits
                     End With
 
-                Case OBJ_VENTURI
+                Case JunctionTypeEnum.VENTURI
                     With JctObj(JctIndex).JVenturi
                         CheckLossUnits(JctIndex, .LossType, .PressureType, .PressureUnits, .FlowType, _
                             .FlowUnits, UnitType, ErrLocation)

@@ -870,8 +870,8 @@ GetKeyError:
     ''' wait, so other event handlers can run before this returns.
     ''' </summary>
     Public Sub Delay(ByVal DelayTime As Single)
-        Dim StartTime As Single = CSng(Timer)
-        Do Until (Timer - StartTime) > DelayTime
+        Dim StartTime As Single = CSng(DateAndTime.Timer)
+        Do Until (DateAndTime.Timer - StartTime) > DelayTime
             System.Windows.Forms.Application.DoEvents()
         Loop
     End Sub

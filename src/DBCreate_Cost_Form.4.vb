@@ -408,7 +408,7 @@ ERROR_HANDLER:
             If NumberOfPipeMaterials > 0 Then
                 ' A new entry defaults to the first material in the list, which is 1-based. With
                 ' no materials, these rows read "NA".
-                .set_TextMatrix(3, CostColIndex, PipeMaterialList.Item(1).Name)
+                .set_TextMatrix(3, CostColIndex, PipeMaterialList(1).Name)
                 .set_TextMatrix(4, CostColIndex, "All Sizes")
                 .set_TextMatrix(5, CostColIndex, "All Types")
             Else
@@ -478,7 +478,7 @@ ERROR_HANDLER:
                     .set_TextMatrix(11, CostColIndex, "NA") 'resource
 
                     If NumberOfPipeMaterials > 0 Then
-                        .set_TextMatrix(3, CostColIndex, PipeMaterialList.Item(1).Name)
+                        .set_TextMatrix(3, CostColIndex, PipeMaterialList(1).Name)
                         .set_TextMatrix(4, CostColIndex, "All Sizes")
                         .set_TextMatrix(5, CostColIndex, "All Types")
                     Else

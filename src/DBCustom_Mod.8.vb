@@ -329,14 +329,14 @@ DBError:
                 For cJ = 1 To CustomJctObj(CustomIndex).NumRawDataSets
                     If CustomJctObj(CustomIndex).IsThereRawData(cJ) Then
                         ' put raw data into program
-                        SetRawData(CustomJctObj(CustomIndex)(cJ), 1)
+                        SetRawData(CustomJctObj(CustomIndex).RawDataSet(cJ), 1)
                     End If
                 Next
             Else
 
                 If CustomJctObj(CustomIndex).IsThereRawData(1) Then
                     ' put raw data into program
-                    SetRawData(CustomJctObj(CustomIndex)(1), 1)
+                    SetRawData(CustomJctObj(CustomIndex).RawDataSet(1), 1)
                 End If
             End If
             NewKey = CustomJctObj(CustomIndex).CustomName
@@ -388,7 +388,7 @@ DBError:
                     For cJ = 1 To JctObj(JctIndexArray(i)).JPump.NumConfigs
                         If CustomJctObj(CustomIndex).IsThereRawData(cJ) Then
                             RawDataManager.RemoveRawDataReference(JctObj(JctIndexArray(i)).JPump.PumpConfig(cJ).RawDataFileName, JctObj(JctIndexArray(i)).Number, ScenarioMgr.CurrentNumber)
-                            JctObj(JctIndexArray(i)).JPump.PumpConfig(cJ).RawDataFileName = CustomJctObj(CustomIndex)(cJ).RefKey
+                            JctObj(JctIndexArray(i)).JPump.PumpConfig(cJ).RawDataFileName = CustomJctObj(CustomIndex).RawDataSet(cJ).RefKey
                             With JctObj(JctIndexArray(i))
                                 .JPump.UpdateRawDataRefs(.JPump.PumpConfig(cJ).RawDataFileName, .Number)
                             End With
@@ -441,10 +441,10 @@ DBError:
 
                     ' update up any scenarios
                     If CustomJctObj(CustomIndex).IsThereRawData(1) Then
-                        JctObj(JctIndexArray(i)).RawDataFileName = CustomJctObj(CustomIndex)(1).RefKey
+                        JctObj(JctIndexArray(i)).RawDataFileName = CustomJctObj(CustomIndex).RawDataSet(1).RefKey
                         ' Raw data references are refreshed only when the old or the new name is
                         ' something other than "None".
-                        If CustomJctObj(CustomIndex)(1).RefKey <> "None" Or PumpRawDataFileNames(1) <> "None" Then
+                        If CustomJctObj(CustomIndex).RawDataSet(1).RefKey <> "None" Or PumpRawDataFileNames(1) <> "None" Then
                             JctObj(JctIndexArray(i)).UpdateRawDataRefs()
                             ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).UpdateScenarioJct(JctIndexArray(i), IgnoreArray, False)
                             RawDataManager.ChangeRawDataRefsOnDataSetChange(JctObj(JctIndexArray(i)).Number, 1, PumpRawDataFileNames(1), JctObj(JctIndexArray(i)).RawDataFileName)

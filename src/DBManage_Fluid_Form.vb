@@ -154,7 +154,7 @@ Partial Friend Class DBManage_Fluid_Form
 
         ' The read-only check here applies only in EXE_Mode, so outside it a read-only fluid's
         ' data can still be edited.
-        If CustomFluidObj.Item(LST_Fluid.SelectedItem.Value).FluidReadOnly And EXE_Mode Then
+        If CustomFluidObj(LST_Fluid.SelectedItem.Value).FluidReadOnly And EXE_Mode Then
             Dim MsgTxt As String = "Data for this fluid cannot be changed because it is in a read-only file."
             Common_Mod.ShowMessage(MsgTxt, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
             Exit Sub
@@ -205,7 +205,7 @@ Partial Friend Class DBManage_Fluid_Form
                 ' The source number comes from the library entry behind the list item, not from
                 ' the edited object.
                 FluidSaveIndex = LST_Fluid.SelectedItem.Value
-                DBSourceNum = CustomFluidObj.Item(FluidSaveIndex).DBSourceNum
+                DBSourceNum = CustomFluidObj(FluidSaveIndex).DBSourceNum
                 ChangeCustomFluidData(DBSourceNum, CurrentFluidObj, FluidName)
             End If
             ' Runs on OK and Cancel alike, so the list, combo and graph always show what is
@@ -235,7 +235,7 @@ Partial Friend Class DBManage_Fluid_Form
             Common_Mod.ShowMessage(MsgTxt, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
             Exit Sub
 
-        ElseIf CustomFluidObj.Item(LST_Fluid.SelectedItem.Value).FluidReadOnly Then
+        ElseIf CustomFluidObj(LST_Fluid.SelectedItem.Value).FluidReadOnly Then
             Dim MsgTxt As String = "Data for this fluid cannot be changed because it is in a read-only file."
             Common_Mod.ShowMessage(MsgTxt, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
             Exit Sub
@@ -261,8 +261,8 @@ Partial Friend Class DBManage_Fluid_Form
                 Else
                     ' A blank or whitespace-only name is ignored without a message.
                     If Not String.IsNullOrWhiteSpace(.TXT_Name.Text) Then
-                        OldFluidName = CustomFluidObj.Item(LST_Fluid.SelectedItem.Value).FluidName
-                        OldDBSourceNum = CustomFluidObj.Item(LST_Fluid.SelectedItem.Value).DBSourceNum
+                        OldFluidName = CustomFluidObj(LST_Fluid.SelectedItem.Value).FluidName
+                        OldDBSourceNum = CustomFluidObj(LST_Fluid.SelectedItem.Value).DBSourceNum
 
                         'This routine checks for and changes all occurances of the fluid in the pipes in the application
                         ChngCstmFluidName(OldDBSourceNum, OldFluidName, .TXT_Name.Text, FluidSaveIndex)
@@ -301,7 +301,7 @@ Partial Friend Class DBManage_Fluid_Form
             Common_Mod.ShowMessage(MsgText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
             Exit Sub
 
-        ElseIf CustomFluidObj.Item(LST_Fluid.SelectedItem.Value).FluidReadOnly Then
+        ElseIf CustomFluidObj(LST_Fluid.SelectedItem.Value).FluidReadOnly Then
             MsgText = "This fluid cannot be deleted because it is in a read-only file."
             Common_Mod.ShowMessage(MsgText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
             Exit Sub
@@ -322,7 +322,7 @@ Partial Friend Class DBManage_Fluid_Form
 
         ' DBSourceNum and the name must be read before Load_User_Fluids rebuilds the list and the
         ' indexes shift.
-        DBSourceNum = CustomFluidObj.Item(LST_Fluid.SelectedItem.Value).DBSourceNum
+        DBSourceNum = CustomFluidObj(LST_Fluid.SelectedItem.Value).DBSourceNum
         DelCstmFluid(DBSourceNum, LST_Fluid.Text)
         ' CurrentFluidObj is set to a blank Fluid so nothing refers to the deleted fluid.
         CurrentFluidObj = Nothing
@@ -393,7 +393,7 @@ Partial Friend Class DBManage_Fluid_Form
         ' plus the curve index and density-table curves use 200 plus the curve index, as inserted
         ' by LST_Fluid_SelectedIndexChanged. Those ranges must not overlap the property values.
         Select Case GraphPropertyIndex
-        Case FluidPropertyType.fluidPropertyDensity
+        Case fluidPropertyTypeEnum.fluidPropertyDensity
             Select Case CurrentFluidObj.DensityCurveFitType
             Case FluidCurveType.functionLogTemplate
                 FORMQuickGraph.LBL_Text_1.Text = "Function, Rho (" & CurrentFluidObj.DensityUnits & ") vs. " & XAxisText
@@ -424,7 +424,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "Rho (" & CurrentFluidObj.DensityUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.DensityCurveFitType
-        Case FluidPropertyType.fluidPropertyViscosity
+        Case fluidPropertyTypeEnum.fluidPropertyViscosity
             Select Case CurrentFluidObj.ViscosityCurveFitType
             Case FluidCurveType.polynomialDataType
                 FORMQuickGraph.LBL_Text_1.Text = "Polynomial, Mu (" & CurrentFluidObj.ViscosityUnits & ") vs. " & XAxisText
@@ -469,7 +469,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "Mu (" & CurrentFluidObj.ViscosityUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.ViscosityCurveFitType
-        Case FluidPropertyType.fluidPropertySpecificHeat
+        Case fluidPropertyTypeEnum.fluidPropertySpecificHeat
             Select Case CurrentFluidObj.SpecificHeatCurveFitType
             Case FluidCurveType.polynomialDataType
                 FORMQuickGraph.LBL_Text_1.Text = "Polynomial, Cp (" & CurrentFluidObj.SpecificHeatUnits & ") vs. " & XAxisText
@@ -500,7 +500,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "Cp (" & CurrentFluidObj.SpecificHeatUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.SpecificHeatCurveFitType
-        Case FluidPropertyType.fluidPropertyConductivity
+        Case fluidPropertyTypeEnum.fluidPropertyConductivity
             Select Case CurrentFluidObj.ThermalConductivityCurveFitType
             Case FluidCurveType.functionLogTemplate
                 FORMQuickGraph.LBL_Text_1.Text = "Function, kt (" & CurrentFluidObj.ThermalConductivityUnits & ") vs. " & XAxisText
@@ -531,7 +531,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "kt (" & CurrentFluidObj.ThermalConductivityUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.ThermalConductivityCurveFitType
-        Case FluidPropertyType.fluidPropertyVaporPressure
+        Case fluidPropertyTypeEnum.fluidPropertyVaporPressure
             Select Case CurrentFluidObj.VaporPressureCurveFitType
             Case FluidCurveType.polynomialDataType
                 FORMQuickGraph.LBL_Text_1.Text = "Polynomial, Pv (" & CurrentFluidObj.VaporPressureUnits & ") vs. " & XAxisText
@@ -577,7 +577,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "Pv (" & CurrentFluidObj.VaporPressureUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.VaporPressureCurveFitType
-        Case FluidPropertyType.fluidPropertyBulkModulus
+        Case fluidPropertyTypeEnum.fluidPropertyBulkModulus
             Select Case CurrentFluidObj.BulkModulusCurveFitType
             Case FluidCurveType.functionLogTemplate
                 FORMQuickGraph.LBL_Text_1.Text = "Function, K (" & CurrentFluidObj.BulkModulusUnits & ") vs. " & XAxisText
@@ -608,7 +608,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "K (" & CurrentFluidObj.BulkModulusUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.BulkModulusCurveFitType
-        Case FluidPropertyType.fluidPropertyRigidityCoef
+        Case fluidPropertyTypeEnum.fluidPropertyRigidityCoef
             Select Case CurrentFluidObj.RigidityCoefCurveFitType
             Case FluidCurveType.functionLogTemplate
                 FORMQuickGraph.LBL_Text_1.Text = "Function, Rc (" & CurrentFluidObj.RigidityCoefUnits & ") vs. " & XAxisText
@@ -639,7 +639,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "Rig. Coef. (" & CurrentFluidObj.RigidityCoefUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.RigidityCoefCurveFitType
-        Case FluidPropertyType.fluidPropertyYieldStress
+        Case fluidPropertyTypeEnum.fluidPropertyYieldStress
             Select Case CurrentFluidObj.YieldStressCurveFitType
             Case FluidCurveType.functionLogTemplate
                 FORMQuickGraph.LBL_Text_1.Text = "Function, YS (" & CurrentFluidObj.YieldStressUnits & ") vs. " & XAxisText
@@ -670,7 +670,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "Yld Stress (" & CurrentFluidObj.YieldStressUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.YieldStressCurveFitType
-        Case FluidPropertyType.fluidPropertyPowerLawK
+        Case fluidPropertyTypeEnum.fluidPropertyPowerLawK
             Select Case CurrentFluidObj.PowerLawKCurveFitType
             Case FluidCurveType.functionLogTemplate
                 FORMQuickGraph.LBL_Text_1.Text = "Function, K (" & CurrentFluidObj.PowerLawKUnits & ") vs. " & XAxisText
@@ -701,7 +701,7 @@ Partial Friend Class DBManage_Fluid_Form
             End Select
             GraphYAxisTitle = "Power Law K Constant (" & CurrentFluidObj.PowerLawKUnits & ")"
             PropertyTypeFlag = CurrentFluidObj.PowerLawKCurveFitType
-        Case FluidPropertyType.fluidPropertyPowerLawN
+        Case fluidPropertyTypeEnum.fluidPropertyPowerLawN
             Select Case CurrentFluidObj.PowerLawNCurveFitType
             Case FluidCurveType.functionLogTemplate
                 FORMQuickGraph.LBL_Text_1.Text = "Function, n (" & CurrentFluidObj.PowerLawKUnits & ") vs. " & XAxisText
@@ -1059,10 +1059,10 @@ Partial Friend Class DBManage_Fluid_Form
 
         LST_Fluid.BindStart()
         For Count = 1 To NumCustomFluids
-            If ((DatabaseObj.Item(CustomFluidObj.Item(Count).DBSourceNum).DBSourceType <> 1) Or DefaultSkip) Then
+            If ((DatabaseObj(CustomFluidObj(Count).DBSourceNum).DBSourceType <> 1) Or DefaultSkip) Then
                 'Must test against False to make sure default data is read
                 'Not just a Zero value
-                LST_Fluid.RENVEVIAListAdd(CustomFluidObj.Item(Count).FluidName, Count)
+                LST_Fluid.RENVEVIAListAdd(CustomFluidObj(Count).FluidName, Count)
             End If
         Next Count
         LST_Fluid.BindEnd()

@@ -1769,7 +1769,7 @@ File_Read_Error:
 			For CurrentIndex = 1 To .NumConstraintParams
 				'Check ID's because have multiple types (pipes, pumps, valves, etc...)
 				'Note: it could be that an object might be listed twice if multiple constraint types for the object
-				If IsValidConstraint(ObjType, mvarConstraintType(.ConstraintMinMax(CurrentIndex))) Then
+				If IsValidConstraint(ObjType, mvarConstraintType(.ConstraintIndex(CurrentIndex))) Then
 					IsRelevantConstraintSet = True
 					Exit Function
 				End If
@@ -1806,8 +1806,8 @@ File_Read_Error:
                         ' because index i can mean a different row in another manager. The source
                         ' index is resolved against this manager's own catalog, so the source sets
                         ' must have been built from this manager's rows.
-                        OtherIndex = ConstraintType(.ConstraintMinMax(CompParamCount))
-                        TempIndex = OtherConstraintManager.ConstraintSet(NewConstIndex).AddConstraintParam(OtherIndex, ConstraintTypeName(.ConstraintMinMax(CompParamCount)), .ConstraintValue(CompParamCount), .ConstraintUnits(CompParamCount))
+                        OtherIndex = ConstraintType(.ConstraintIndex(CompParamCount))
+                        TempIndex = OtherConstraintManager.ConstraintSet(NewConstIndex).AddConstraintParam(OtherIndex, ConstraintTypeName(.ConstraintIndex(CompParamCount)), .ConstraintValue(CompParamCount), .ConstraintUnits(CompParamCount))
                         NewParamIndex = TempIndex
                     Next CompParamCount
                 End With
@@ -1838,8 +1838,8 @@ File_Read_Error:
                     ' The index stored in the other manager's set is resolved against this
                     ' manager's catalog. Both managers must therefore share the same row order,
                     ' which InitializeConstraintTypes with the same SetType gives.
-                    OtherIndex = ConstraintType(.ConstraintMinMax(CompParamCount))
-                    TempIndex = mvarConstraintSet(NewConstIndex).AddConstraintParam(OtherIndex, ConstraintTypeName(.ConstraintMinMax(CompParamCount)), .ConstraintValue(CompParamCount), .ConstraintUnits(CompParamCount))
+                    OtherIndex = ConstraintType(.ConstraintIndex(CompParamCount))
+                    TempIndex = mvarConstraintSet(NewConstIndex).AddConstraintParam(OtherIndex, ConstraintTypeName(.ConstraintIndex(CompParamCount)), .ConstraintValue(CompParamCount), .ConstraintUnits(CompParamCount))
                     NewParamIndex = TempIndex
                 Next CompParamCount
             End With
@@ -1975,7 +1975,7 @@ File_Read_Error:
                     For ii = 1 To ptrPipeConstSets.ConstraintSet(CurrentSet).NumConstraintParams
                         ' Each row reads "<type name> = <value> <units>", with the type name
                         ' looked up through the catalog index stored in the set.
-                        ConstraintName = ptrPipeConstSets.ConstraintTypeName(ptrPipeConstSets.ConstraintSet(CurrentSet).ConstraintMinMax(ii)) & " = " & ToSTR(ptrPipeConstSets.ConstraintSet(CurrentSet).ConstraintValue(ii)) & " " & ptrPipeConstSets.ConstraintSet(CurrentSet).ConstraintUnits(ii)
+                        ConstraintName = ptrPipeConstSets.ConstraintTypeName(ptrPipeConstSets.ConstraintSet(CurrentSet).ConstraintIndex(ii)) & " = " & ToSTR(ptrPipeConstSets.ConstraintSet(CurrentSet).ConstraintValue(ii)) & " " & ptrPipeConstSets.ConstraintSet(CurrentSet).ConstraintUnits(ii)
                         nodeAlert = AddNodeToTreeView(LocalTreeView, parentkey, key, ConstraintName, drimagelistEnum.drimagelistRedTriangle, nodeset)
                     Next
                 Next
@@ -2003,7 +2003,7 @@ File_Read_Error:
                     i = 1
                     key = parentkey & "-p" & i.ToString
                     For ii = 1 To ptrPumpConstSets.ConstraintSet(CurrentSet).NumConstraintParams
-                        ConstraintName = ptrPumpConstSets.ConstraintTypeName(ptrPumpConstSets.ConstraintSet(CurrentSet).ConstraintMinMax(ii)) & " = " & ToSTR(ptrPumpConstSets.ConstraintSet(CurrentSet).ConstraintValue(ii)) & " " & ptrPumpConstSets.ConstraintSet(CurrentSet).ConstraintUnits(ii)
+                        ConstraintName = ptrPumpConstSets.ConstraintTypeName(ptrPumpConstSets.ConstraintSet(CurrentSet).ConstraintIndex(ii)) & " = " & ToSTR(ptrPumpConstSets.ConstraintSet(CurrentSet).ConstraintValue(ii)) & " " & ptrPumpConstSets.ConstraintSet(CurrentSet).ConstraintUnits(ii)
                         nodeAlert = AddNodeToTreeView(LocalTreeView, parentkey, key, ConstraintName, drimagelistEnum.drimagelistRedTriangle, nodeset)
                     Next
                 Next
@@ -2027,7 +2027,7 @@ File_Read_Error:
                     i = 1
                     key = parentkey & "-p" & i.ToString
                     For ii = 1 To ptrCVConstSets.ConstraintSet(CurrentSet).NumConstraintParams
-                        ConstraintName = ptrCVConstSets.ConstraintTypeName(ptrCVConstSets.ConstraintSet(CurrentSet).ConstraintMinMax(ii)) & " = " & ToSTR(ptrCVConstSets.ConstraintSet(CurrentSet).ConstraintValue(ii)) & " " & ptrCVConstSets.ConstraintSet(CurrentSet).ConstraintUnits(ii)
+                        ConstraintName = ptrCVConstSets.ConstraintTypeName(ptrCVConstSets.ConstraintSet(CurrentSet).ConstraintIndex(ii)) & " = " & ToSTR(ptrCVConstSets.ConstraintSet(CurrentSet).ConstraintValue(ii)) & " " & ptrCVConstSets.ConstraintSet(CurrentSet).ConstraintUnits(ii)
                         nodeAlert = AddNodeToTreeView(LocalTreeView, parentkey, key, ConstraintName, drimagelistEnum.drimagelistRedTriangle, nodeset)
                     Next
                 Next
@@ -2052,7 +2052,7 @@ File_Read_Error:
                     i = 1
                     key = parentkey & "-p" & i.ToString
                     For ii = 1 To ptrJctConstSets.ConstraintSet(CurrentSet).NumConstraintParams
-                        ConstraintName = ptrJctConstSets.ConstraintTypeName(ptrJctConstSets.ConstraintSet(CurrentSet).ConstraintMinMax(ii)) & " = " & ToSTR(ptrJctConstSets.ConstraintSet(CurrentSet).ConstraintValue(ii)) & " " & ptrJctConstSets.ConstraintSet(CurrentSet).ConstraintUnits(ii)
+                        ConstraintName = ptrJctConstSets.ConstraintTypeName(ptrJctConstSets.ConstraintSet(CurrentSet).ConstraintIndex(ii)) & " = " & ToSTR(ptrJctConstSets.ConstraintSet(CurrentSet).ConstraintValue(ii)) & " " & ptrJctConstSets.ConstraintSet(CurrentSet).ConstraintUnits(ii)
                         nodeAlert = AddNodeToTreeView(LocalTreeView, parentkey, key, ConstraintName, drimagelistEnum.drimagelistRedTriangle, nodeset)
                     Next
                 Next

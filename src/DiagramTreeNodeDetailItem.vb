@@ -763,7 +763,7 @@ NextD:
                         Dim keysubtype As String = ""
                         ' For pumps, a non-empty config name adds a "-cfg" node under the pump
                         ' name node, and the cost items go under that node.
-                        If .JctType = JctCodes.jctPump Then
+                        If .JctType = JunctionTypeEnum.PUMP Then
                             Dim mysizename = GetFieldFromReference(2, .RefersToName, sepTypeEnum.SepTypeComma)
 
                             Dim MyCfgName As String = ""

@@ -443,9 +443,9 @@ Partial Module Dialog_Mod
 
                 Cursor.Current = Cursors.Default
                 ErrMsg = "The following file does not exist:" & ControlChars.CrLf & ControlChars.CrLf & ProjectPathName
-                ShowMessage(Text:=ErrMsg,
-                            Buttons:=MessageBoxButtons.OK,
-                            Icon:=MessageBoxIcon.Information)
+                ShowMessage(msg:=ErrMsg,
+                            ButtonType:=MessageBoxButtons.OK,
+                            IconType:=MessageBoxIcon.Information)
                 ErrorFlag = -1
                 FileOK = False
 
@@ -574,9 +574,9 @@ Partial Module Dialog_Mod
                     Cursor.Current = Cursors.Default
                     ErrMsg = "Input file is from a later version of " & AFTAppName & " than " & Format(GetAppVersion(), "#.0") & ", which you are currently running. Thus the file format may not be consistent with " & AFTAppName & " " & Format(GetAppVersion(), "#.0") & ". Do you want to try to open the file anyway?"
                     ' No is the default button, so pressing Enter declines to open a newer file.
-                    DialogResult1 = ShowMessage(Text:=ErrMsg,
-                                                Buttons:=MessageBoxButtons.YesNo,
-                                                Icon:=MessageBoxIcon.Warning,
+                    DialogResult1 = ShowMessage(msg:=ErrMsg,
+                                                ButtonType:=MessageBoxButtons.YesNo,
+                                                IconType:=MessageBoxIcon.Warning,
                                                 DefaultButton:=MessageBoxDefaultButton.Button2)
 
                     If DialogResult1 = Windows.Forms.DialogResult.No Then

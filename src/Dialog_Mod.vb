@@ -595,19 +595,19 @@ PROC_ERR:
                 Dim DLLVer As String = ""
                 ' The metric URL on the shared help entry is rewritten on each call. When the app
                 ' number matches none of these, the entry keeps its current URL.
-                If GetAppNumber(DLLVer) = AllApps.Fathom Then
+                If GetAppNumber(DLLVer) = appNumbers.appNumberFathom Then
                     HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/fathom14metric/Examples/Overview.html"
                 Else
                     DLLVer = ""
-                    If GetAppNumber(DLLVer) = AllApps.Arrow Then
+                    If GetAppNumber(DLLVer) = appNumbers.appNumberArrow Then
                         HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/arrow11metric/Examples/Overview.html"
                     Else
                         DLLVer = ""
-                        If GetAppNumber(DLLVer) = AllApps.Impulse Then
+                        If GetAppNumber(DLLVer) = appNumbers.appNumberImpulse Then
                             HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/impulse11metric/Examples/Overview.html"
                         Else
                             DLLVer = ""
-                            If GetAppNumber(DLLVer) = AllApps.XStream Then
+                            If GetAppNumber(DLLVer) = appNumbers.appNumberXStream Then
                                 HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/xstream4metric/Examples/Overview.html"
                             End If
                         End If

@@ -30,7 +30,7 @@ Partial Friend Class ExcelExportManager
                 Dim tagOutputType As Integer = 3
                 ' timestep is converted with CInt here, so a non-numeric string throws. The pipe
                 ' branch passes the string unchanged.
-                GetJctOutputVars(Vals, parameter, parameterUnits, index, bForceRecalc, CInt(timestep), bIsTransAndNoAveData, tagOutputType, bIsInternalCall:=False)
+                GetJctOutputVars(Vals, parameter, parameterUnits, index, bForceRecalc, CInt(timestep), bIsTransAndNoAveData, tagOutputType)
                 Dim CheckValue As Double = Vals(index)
                 If CheckValue > GetSpecialOutputFlags() Then
                     calculatedValue = Vals(index)

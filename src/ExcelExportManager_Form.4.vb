@@ -165,7 +165,7 @@ Partial Friend Class ExcelExportManager_Form
             'load GSCVariablesDict and GSCVariablesParameterList
             GroupGoalCounter = 0
             ' Goals are numbered from 1, and those with Apply set to False are skipped.
-            For ObjectIndex = 1 To GSCManager.NumGoals()
+            For ObjectIndex = 1 To GSCManager.NumGoals
                 If (GSCManager.GoalObj(ObjectIndex).Apply = True) Then
                     GoalType = GSCManager.GoalObj(ObjectIndex).ObjectType
                     Dim goalID As Integer = GSCManager.GoalObj(ObjectIndex).GoalID
@@ -261,7 +261,7 @@ Partial Friend Class ExcelExportManager_Form
             'GSCVariablesDict and GSCGoalsDict both use node/run and param ID for the key, just use the display text in the corresponding list.
 
             GroupGoalCounter = 0
-            For ObjectIndex = 1 To GSCManager.NumVariables()
+            For ObjectIndex = 1 To GSCManager.NumVariables
                 If (GSCManager.VariableObj(ObjectIndex).Apply = True) Then
                     Dim objType As Integer = GSCManager.VariableObj(ObjectIndex).ObjectType
                     Dim objID As Integer = GSCManager.VariableObj(ObjectIndex).VariableID

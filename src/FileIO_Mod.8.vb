@@ -313,7 +313,6 @@ BeginPrefRead:
 dbreaderrorhere:
 
 DBReadError:
-dbreaderror:
         Cursor.Current = Cursors.Default
         Dim temp As String = "There was an error reading the Databases."
         ErrLocation = "Reading Database Libraries"

@@ -337,7 +337,7 @@ Partial Module Graphics
                             LabelX = PipeEndX - (1 - 1.41 * Math.Sin(AngleRad)) * LineLabelOffset / 2
                             LabelY = LabelY - 1.41 * Math.Sin(AngleRad) * OffsetDiff
                         End If
-                    ElseIf (.Xwksp(1) < .PointEnd.X) And (.Ywksp(1) < .PointEnd.Y) Then
+                    ElseIf (.Xwksp(1) > .PointEnd.X) And (.Ywksp(1) < .PointEnd.Y) Then
                         'JCT is above upstream of JCT, label placement - to left of JCT
                         'offset by one half label height and length
                         If AngleRad > PI / 12 Then

@@ -880,6 +880,7 @@ Partial Module Graphics
         Return (Y / (ScaleHeight / OriginalHeightInPixels))
     End Function
 
+    <System.Runtime.CompilerServices.Extension>
     Friend Function ResizeImage(image As Image, NewSize As Size, Optional ByVal InterpolationMode As Drawing2D.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic,
                                 Optional ByVal PreserveAspectRatio As Boolean = True) As Image
 

@@ -77,7 +77,7 @@ Partial Module ImpulseImport
             If DataStringVersion <= 1 And .ValveSource = valveSourceEnum.valveSourceHandbook Then
                 .AddLossID = GetIDFromF5AddLossIndex(.AddLossID)
                 If .ParentJctIndex > 0 Then
-                    JctObj.Item(.ParentJctIndex).CustomName = "None"
+                    JctObj(.ParentJctIndex).CustomName = "None"
                 End If
             Else
                 If DataStringVersion = 0 Then

@@ -57,7 +57,7 @@ Friend Class InsulationMaterialThermal
 			' Preserve, which discards data from an earlier call.
 			mvarNumMaterials = 0
 			For i = 1 To MaxPipeIndex
-                With .Item(i)
+                With PipeObj(i)
                     ' Only these four models read wall conductivity. Pipes with any other model
                     ' are skipped and keep whatever values they already hold.
                     If .HeatTransferModel = HT.Convection Or .HeatTransferModel = HT.Convection_HeatFlux Or .HeatTransferModel = HT.Convection_HeatTrace Or .HeatTransferModel = HT.BuriedPipe Then
@@ -91,7 +91,7 @@ Friend Class InsulationMaterialThermal
                                             'Not expected
                                     End Select
                                 Else
-                                    PipeObj.Item(i).WallConductivityConstantData(2) = -1
+                                    PipeObj(i).WallConductivityConstantData(2) = -1
                                 End If
                             End With
 
@@ -139,7 +139,7 @@ Friend Class InsulationMaterialThermal
                                                 PipeObj.Item(i).WallConductivityIndex(J) = cndx
                                         End Select
                                     Else
-                                        PipeObj.Item(i).WallConductivityConstantData(J) = -1
+                                        PipeObj(i).WallConductivityConstantData(J) = -1
                                     End If
                                 End With
                             Next
@@ -231,7 +231,7 @@ Friend Class InsulationMaterialThermal
 			Case 0 'Pipe
 				DBIndex = GetMatNameIndex(conductivityName)
 				If DBIndex > 0 Then
-                    With PipeMaterialList.Item(DBIndex)
+                    With PipeMaterialList(DBIndex)
                         mvarDatabaseObjectName(mvarNumMaterials) = .Name
                         mvarConductivityCurveFitType(mvarNumMaterials) = .CurveFitType(1)
                         mvarNativeTemperatureUnitsIndex(mvarNumMaterials) = SolveMod.GetTemperatureUnitsIndex(.TemperatureUnits)
@@ -271,7 +271,7 @@ Friend Class InsulationMaterialThermal
                     ' The loop does not stop at the first match, so if two custom insulations
                     ' share a name, the last one wins.
                     For ObjIndex = 1 To NumCustomInsulations
-                        With .Item(ObjIndex)
+                        With CustomInsulationObj(ObjIndex)
                             If conductivityName = .Name Then
                                 
                                 mvarDatabaseObjectName(mvarNumMaterials) = .Name

@@ -70,13 +70,13 @@ Partial Friend Class JunctionCommon
 
         With OtherJct
             Select Case .JctType
-                Case ComponentData.cJCheckValve
+                Case JunctionTypeEnum.CHECK_VALVE
                     With .JCheckValve
                         ' And binds tighter than Or, so this reads (LossType > 0 And LossType <>
-                        ' 7) Or JctType = cJValve. The unqualified JctType is this junction's
+                        ' 7) Or JctType = JunctionTypeEnum.VALVE. The unqualified JctType is this junction's
                         ' type, not the source's. A valve target therefore takes check valve data
                         ' of any loss type, including 0 and 7.
-                        If .LossType > 0 And .LossType <> 7 Or JctType = ComponentData.cJValve Then
+                        If .LossType > 0 And .LossType <> 7 Or JctType = JunctionTypeEnum.VALVE Then
                             BaseAreaType = .BaseAreaType
                             BaseAreaValue = .BaseAreaValue
                             BaseAreaUnits = .BaseAreaUnits
@@ -108,7 +108,7 @@ Partial Friend Class JunctionCommon
 
                 ' General components and heat exchangers are copied whatever their loss type. A
                 ' loss type of 0 is kept and still passes the check after the source switch.
-                Case ComponentData.cJGenComp
+                Case JunctionTypeEnum.GENCOMP
                     With .JGenComp
                         BaseAreaType = .BaseAreaType
                         BaseAreaValue = .BaseAreaValue
@@ -133,7 +133,7 @@ Partial Friend Class JunctionCommon
                         LossMultipliers = .LossMultipliers
                     End With
 
-                Case ComponentData.cJHeatExch
+                Case JunctionTypeEnum.HEAT_EXCH
                     With .JHeatExch
                         BaseAreaType = .BaseAreaType
                         BaseAreaValue = .BaseAreaValue
@@ -158,7 +158,7 @@ Partial Friend Class JunctionCommon
                         LossMultipliers = .LossMultipliers
                     End With
 
-                Case ComponentData.cJOrifice
+                Case JunctionTypeEnum.ORIFICE
                     With .JOrifice
                         ' Orifices qualify either by OrificeType 2 or by a positive loss type.
                         If .OrificeType = 2 Or .LossType > 0 Then
@@ -186,7 +186,7 @@ Partial Friend Class JunctionCommon
                         End If
                     End With
 
-                Case ComponentData.cJReliefValve
+                Case JunctionTypeEnum.RELIEF_VALVE
                     With .JReliefValve
                         ' Loss types 5 and 8 are copied as loss type 0, with pressure and flow
                         ' units set to "None". Pressure, flow, graph and curve fit types are not
@@ -218,7 +218,7 @@ Partial Friend Class JunctionCommon
                             LossMultipliers = .LossMultipliers
                         ' Types 5 and 8 took the branch above. This branch covers other positive
                         ' loss types except 7, or any loss type when this junction is a valve.
-                        ElseIf .LossType > 0 And .LossType <> 7 Or JctType = ComponentData.cJValve Then
+                        ElseIf .LossType > 0 And .LossType <> 7 Or JctType = JunctionTypeEnum.VALVE Then
                             BaseAreaType = .BaseAreaType
                             BaseAreaValue = .BaseAreaValue
                             BaseAreaUnits = .BaseAreaUnits
@@ -243,7 +243,7 @@ Partial Friend Class JunctionCommon
                         End If
                     End With
 
-                Case ComponentData.cJScreen
+                Case JunctionTypeEnum.SCREEN_LOSS
                     With .JScreen
                         ' Screens qualify either by ScreenType 4 or by a positive loss type.
                         If .ScreenType = 4 Or .LossType > 0 Then
@@ -271,7 +271,7 @@ Partial Friend Class JunctionCommon
                         End If
                     End With
 
-                Case ComponentData.cJSpray
+                Case JunctionTypeEnum.SPRAY
                     With .JSpray
                         ' Only loss type 3 is copied from a spray. Base area keeps its defaults,
                         ' the user loss value becomes 0 and loss multipliers are not copied.
@@ -298,7 +298,7 @@ Partial Friend Class JunctionCommon
                         End If
                     End With
 
-                Case ComponentData.cJValve
+                Case JunctionTypeEnum.VALVE
                     With .JValve
                         ' Target types 21 and 10 take valve data whatever its loss type. For any
                         ' other target the loss type must be positive and not 7.
@@ -330,7 +330,7 @@ Partial Friend Class JunctionCommon
                         End If
                     End With
 
-                Case ComponentData.cJVenturi
+                Case JunctionTypeEnum.VENTURI
                     With .JVenturi
                         ' Venturis qualify by any positive loss type.
                         If .LossType > 0 Then
@@ -368,7 +368,7 @@ Partial Friend Class JunctionCommon
 
         ' A target whose type has no case here receives nothing, even though the source was read.
         Select Case JctType
-            Case ComponentData.cJCheckValve
+            Case JunctionTypeEnum.CHECK_VALVE
                 With JCheckValve
                     .BaseAreaType = BaseAreaType
                     .BaseAreaValue = BaseAreaValue
@@ -404,7 +404,7 @@ Partial Friend Class JunctionCommon
                     If CopyLossMults Then .LossMultipliers = LossMultipliers
                 End With
 
-            Case ComponentData.cJGenComp
+            Case JunctionTypeEnum.GENCOMP
                 With JGenComp
                     .BaseAreaType = BaseAreaType
                     .BaseAreaValue = BaseAreaValue
@@ -431,7 +431,7 @@ Partial Friend Class JunctionCommon
                     If CopyLossMults Then .LossMultipliers = LossMultipliers
                 End With
 
-            Case ComponentData.cJHeatExch
+            Case JunctionTypeEnum.HEAT_EXCH
                 With JHeatExch
                     .BaseAreaType = BaseAreaType
                     .BaseAreaValue = BaseAreaValue
@@ -458,7 +458,7 @@ Partial Friend Class JunctionCommon
                     If CopyLossMults Then .LossMultipliers = LossMultipliers
                 End With
 
-            Case ComponentData.cJOrifice
+            Case JunctionTypeEnum.ORIFICE
                 With JOrifice
                     .BaseAreaType = BaseAreaType
                     .BaseAreaValue = BaseAreaValue
@@ -489,7 +489,7 @@ Partial Friend Class JunctionCommon
                     If CopyLossMults Then .LossMultipliers = LossMultipliers
                 End With
 
-            Case ComponentData.cJReliefValve
+            Case JunctionTypeEnum.RELIEF_VALVE
                 With JReliefValve
                     .BaseAreaType = BaseAreaType
                     .BaseAreaValue = BaseAreaValue
@@ -516,7 +516,7 @@ Partial Friend Class JunctionCommon
                     If CopyLossMults Then .LossMultipliers = LossMultipliers
                 End With
 
-            Case ComponentData.cJScreen
+            Case JunctionTypeEnum.SCREEN_LOSS
                 With JScreen
                     .BaseAreaType = BaseAreaType
                     .BaseAreaValue = BaseAreaValue
@@ -546,7 +546,7 @@ Partial Friend Class JunctionCommon
                     If CopyLossMults Then .LossMultipliers = LossMultipliers
                 End With
 
-            Case ComponentData.cJSpray
+            Case JunctionTypeEnum.SPRAY
                 With JSpray
                     ' A spray target accepts only loss type 3. Its base area, user loss value and
                     ' loss multipliers are never written, whatever the source.
@@ -573,7 +573,7 @@ Partial Friend Class JunctionCommon
                     End If
                 End With
 
-            Case ComponentData.cJValve
+            Case JunctionTypeEnum.VALVE
                 With JValve
                     .BaseAreaType = BaseAreaType
                     .BaseAreaValue = BaseAreaValue
@@ -603,7 +603,7 @@ Partial Friend Class JunctionCommon
                     If CopyLossMults Then .LossMultipliers = LossMultipliers
                 End With
 
-            Case ComponentData.cJVenturi
+            Case JunctionTypeEnum.VENTURI
                 With JVenturi
                     .BaseAreaType = BaseAreaType
                     .BaseAreaValue = BaseAreaValue

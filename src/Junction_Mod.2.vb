@@ -320,7 +320,7 @@ Partial Module Junction_Mod
                 GetEventText = "EGL Diff. Between Pipes"
             Case optEventTypeEnum.optEventTypeSprayDischargeOutflow
                 If QualifiedEventsOnly Then
-                    If NumberOfComponentTypes(ComponentTypeSprayDischarge) = 0 Then Exit Function
+                    If NumberOfComponentTypes(JunctionTypeEnum.SPRAY) = 0 Then Exit Function
                 End If
                 GetEventText = "Spray Discharge Outflow"
             Case optEventTypeEnum.optEventTypeTankPressure

@@ -30,7 +30,7 @@ Partial Module ModelData_Mod
         If EXE_Mode Then On Error Resume Next
 
         numvals = 0
-        For index = 1 To NumberOfComponentTypes(DeadEnd_JType)
+        For index = 1 To NumberOfComponentTypes(JunctionTypeEnum.DEAD_END)
             numvals = numvals + 1
             ' The sign of PipeNumber is dropped before the tag lookup, so a negative entry still
             ' finds its pipe.

@@ -86,10 +86,10 @@ Partial Module Output_Mod
                     ' than mass or mole adds no line.
                     If FluidMixturesExistInModel() Then
                         Select Case .FractionUnitsType
-                            Case FluidFractionUnitsEnum.fractionMass
+                            Case ConcentrationBasisEnum.fractionMass
                                 List1.Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSYSTEM_PROPERTIES, "Fraction Basis for Mixture", , , , , , ) & "= " & LanguageObj.GetLangString(LangGroupEnum.langgroupSYSTEM_PROPERTIES, ("Mass"), , , , , , ))
 
-                            Case FluidFractionUnitsEnum.fractionMole
+                            Case ConcentrationBasisEnum.fractionMole
                                 List1.Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSYSTEM_PROPERTIES, "Fraction Basis for Mixture", , , , , , ) & "= " & LanguageObj.GetLangString(LangGroupEnum.langgroupSYSTEM_PROPERTIES, ("Mole"), , , , , , ))
 
                         End Select

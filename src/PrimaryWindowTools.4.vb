@@ -11,17 +11,17 @@ Partial Module PrimaryWindowTools
 
         ' If the app number matches none of the cases, the caption keeps its previous text.
         Select Case GetAppNumber(proID)
-            Case WorkspaceIDs.Fathom
+            Case appNumbers.appNumberFathom
                 ' Caption and Text are both set so the bar item and its text show the same label.
                 FORMMenus.tb_WhatsNew.Caption = "What's New In Fathom " & GetAppVersion("")
                 FORMMenus.tb_WhatsNew.Text = "What's New In Fathom " & GetAppVersion("")
-            Case WorkspaceIDs.Arrow
+            Case appNumbers.appNumberArrow
                 FORMMenus.tb_WhatsNew.Caption = "What's New In Arrow " & GetAppVersion("")
                 FORMMenus.tb_WhatsNew.Text = "What's New In Arrow " & GetAppVersion("")
-            Case WorkspaceIDs.Impulse
+            Case appNumbers.appNumberImpulse
                 FORMMenus.tb_WhatsNew.Caption = "What's New In Impulse " & GetAppVersion("")
                 FORMMenus.tb_WhatsNew.Text = "What's New In Impulse " & GetAppVersion("")
-            Case WorkspaceIDs.xStream
+            Case appNumbers.appNumberXStream
                 FORMMenus.tb_WhatsNew.Caption = "What's New In xStream " & GetAppVersion("")
                 FORMMenus.tb_WhatsNew.Text = "What's New In xStream " & GetAppVersion("")
         End Select

@@ -80,7 +80,7 @@ Module RightsManagement_Mod
             Case protectmodeEnum.protectmodeUSBKey, protectmodeEnum.protectmodeNetworkKey
                 'Turn on timer to recheck if not displayed
                 If ProtectCheckTime >= 0 Then
-                    CheckTime = Timer - ProtectCheckTime
+                    CheckTime = DateAndTime.Timer - ProtectCheckTime
                     ' Timer counts seconds since midnight, so a negative difference means midnight
                     ' has passed since the last check, and a day of 86400 seconds is added back.
                     ' Example: last check at 86390, now 20, gives 20 - 86390 + 86400 = 30 seconds.
@@ -101,7 +101,7 @@ Module RightsManagement_Mod
                         End If
                         ' The reference time is reset before checking, so the next 60-second
                         ' window starts now even if the check fails.
-                        ProtectCheckTime = Timer()
+                        ProtectCheckTime = DateAndTime.Timer()
                         Dim CheckType As Integer = 1
                         Dim TokenDebug As Boolean = DebugTokens
                         ' Token tracing inside the checks follows DebugCheckTime for this pass

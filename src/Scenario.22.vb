@@ -71,7 +71,7 @@ Partial Friend Class Scenario
             ' The loop walks the parent's groups. ScenarioGroup below is the parent's group.
             ' ParentGroup is the index of the group in this scenario with the same name and type,
             ' so mvarScenarioGroup(ParentGroup) is this scenario's copy.
-            For ScenarioIndex = 1 To ScenarioMgr.Scenario(ParentScenarioIndex).NumScenarioGroups()
+            For ScenarioIndex = 1 To ScenarioMgr.Scenario(ParentScenarioIndex).NumScenarioGroups
                 ScenarioGroup = ScenarioMgr.Scenario(ParentScenarioIndex).ScenarioGroup(ScenarioIndex)
 
                 ' If the scenario group is to be ignored (i.e. General Scenario Groups), go ahead and use this information
@@ -269,7 +269,7 @@ Partial Friend Class Scenario
 
         ' Loop on all scenario groups for the requested scenario and add them
         '  to the input instance's group manager....
-        For i = 1 To NumScenarioGroups()
+        For i = 1 To NumScenarioGroups
             GroupData = mvarScenarioGroup(i).BuildData()
             GroupAdded = LocalGroupManager.AddGroup(mvarScenarioGroup(i).GroupName, mvarScenarioGroup(i).GroupType, False)
             If GroupAdded Then
@@ -354,13 +354,13 @@ Partial Friend Class Scenario
 
         Select Case ObjType
             Case ComponentData.objtypesEnum.objtypePipe
-                For i = 1 To NumScenarioGroups()
+                For i = 1 To NumScenarioGroups
                     If ScenarioGroup(i).IsPipeInGroup(DeletedTag) Then
                         Call ScenarioGroup(i).RemovePipe(DeletedTag, True)
                     End If
                 Next i
             Case ComponentData.objtypesEnum.objtypeJct
-                For i = 1 To NumScenarioGroups()
+                For i = 1 To NumScenarioGroups
                     If ScenarioGroup(i).IsJctInGroup(DeletedTag) Then
                         Call ScenarioGroup(i).RemoveJct(DeletedTag, True)
                     End If

@@ -71,7 +71,7 @@ Partial Friend Class Scenario
 		If NumRead > 0 Then
 			' If the count line is missing, NumDBs stays 0, the loop does nothing and DBConnect is
 			' left unchanged.
-			NumDBs = CInteger(InputStr, Bad:=False)
+			NumDBs = CInteger(InputStr)
 		End If
 		
         For i = 1 To NumDBs
@@ -191,7 +191,7 @@ Partial Friend Class Scenario
 		If NumRead > 0 Then
 			' If "Num Jct Deltas" reads as 0, the count drops to 0 but the old array is kept. If
 			' the line is absent, both the count and the array stay as passed in.
-			NumDeltas = CInteger(InputStr, Bad:=False)
+			NumDeltas = CInteger(InputStr)
 			If NumDeltas > 0 Then
 				' ReDim without Preserve throws away the deltas passed in, including those copied
 				' from the parent, whenever a count above zero is read. A scenario's delta list
@@ -211,7 +211,7 @@ Partial Friend Class Scenario
                     ErrLocation = "Jct Delta Type"
 
                     ' Int1 is the number of values expected, stored from index 1 up to NumDeltas.
-                    GetIntArray(InputStr, 1, Int1, IntVar, BadData, Errlocation:=ErrLocation, Bad:=False)
+                    GetIntArray(InputStr, 1, Int1, IntVar, BadData, Errlocation:=ErrLocation)
 
                     ' Bad data stops the read partway through. Fields already filled stay written,
                     ' and the later field lines are not read at all.
@@ -250,7 +250,7 @@ Partial Friend Class Scenario
                     Int1 = NumDeltas
                     ErrLocation = "Jct Delta Upstream"
 
-                    GetIntArray(InputStr, 1, Int1, IntVar, BadData, Errlocation:=ErrLocation, Bad:=False)
+                    GetIntArray(InputStr, 1, Int1, IntVar, BadData, Errlocation:=ErrLocation)
 
                     If BadData > 0 Then Exit Sub
 
@@ -269,7 +269,7 @@ Partial Friend Class Scenario
                     Int1 = NumDeltas
                     ErrLocation = "Jct Delta Downstream"
 
-                    GetIntArray(InputStr, 1, Int1, IntVar, BadData, Errlocation:=ErrLocation, Bad:=False)
+                    GetIntArray(InputStr, 1, Int1, IntVar, BadData, Errlocation:=ErrLocation)
 
                     If BadData > 0 Then Exit Sub
 
@@ -357,7 +357,7 @@ Partial Friend Class Scenario
 
             'set mvarParentCostSettings.CostReportParamAvailible(1) based on cost data type and optimization or size
             If ScenarioSizingAccess = eSizingOptimization.SizingAccess Or ScenarioSizingAccess = eSizingOptimization.Undefined Then 'cost mode is valid for sizing
-                Optimization_Mod.SetCostReportParamAvailibility(ScenarioCostCalcMode, CInteger(CStr(mvarParentCostSettings.CostDataType), Bad:=False), mvarParentCostSettings.CostType(1))
+                Optimization_Mod.SetCostReportParamAvailibility(ScenarioCostCalcMode, CInteger(CStr(mvarParentCostSettings.CostDataType)), mvarParentCostSettings.CostType(1))
             Else 'cost for objective
                 Optimization_Mod.SetCostReportParamAvailibility(eSizingOptimization.OptimizeAccess, mvarParentOptCtrl.ObjectiveCategory, mvarParentOptCtrl.ObjectiveCostType(1))
             End If
@@ -405,7 +405,7 @@ Partial Friend Class Scenario
             BuildCostSettings(0, ScenarioCostSettings, ErrLocation)
 
             If ScenarioSizingAccess = eSizingOptimization.SizingAccess Or ScenarioSizingAccess = eSizingOptimization.Undefined Then 'cost mode is valid for sizing
-                Optimization_Mod.SetCostReportParamAvailibility(ScenarioCostCalcMode, CInteger(CStr(ScenarioCostSettings.CostDataType), Bad:=False), ScenarioCostSettings.CostType(1))
+                Optimization_Mod.SetCostReportParamAvailibility(ScenarioCostCalcMode, CInteger(CStr(ScenarioCostSettings.CostDataType)), ScenarioCostSettings.CostType(1))
             Else 'cost for objective
                 Optimization_Mod.SetCostReportParamAvailibility(eSizingOptimization.OptimizeAccess, ScenarioOptCtrl.ObjectiveCategory, ScenarioOptCtrl.ObjectiveCostType(1))
             End If

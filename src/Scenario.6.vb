@@ -225,7 +225,7 @@ Partial Friend Class Scenario
         'get variables
         With ScenarioGSCVariables
             For i = 1 To .NumElements
-                ci = .Item(i)
+                ci = .Element(i)
                 cj = GSCManager.GetVariableIndexFromID(ci)
                 If cj > 0 Then
                     GSCManager.VariableObj(cj).Apply = True
@@ -236,7 +236,7 @@ Partial Friend Class Scenario
         'get goals
         With ScenarioGSCGoals
             For i = 1 To .NumElements
-                ci = .Item(i)
+                ci = .Element(i)
                 cj = GSCManager.GetGoalIndexFromID(ci)
                 If cj > 0 Then
                     GSCManager.GoalObj(cj).Apply = True

@@ -407,7 +407,7 @@ Partial Friend Class Scenario
         Dim OutputSectionFound As Integer = 0
         If ScenarioNum = 1 Then
             ' For scenario 1 the heading comes from DatabaseObj item 1, which must exist.
-            Section = DatabaseObj.Item(1).GetDBSectionHeader(4, False)
+            Section = DatabaseObj(1).GetDBSectionHeader(4, False)
             NEWLoadHeadingData(FileNum, Section, OutputSectionFound, False, False, True)
             If OutputSectionFound = 0 Then
                 Section = "[OUTPUT -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Name & "]"

@@ -570,7 +570,7 @@ Partial Friend Class ScenarioManager
         Next
 
         For Each pTag In ActivePipeTagInfo.Keys
-            PipeTagRegister.AddTag(pTag, s.FullPath, NumJcts:=0)
+            PipeTagRegister.AddTag(pTag, s.FullPath, ObjJctType:=0)
             s.AddPipeTagNameToList(pTag, ActivePipeTagInfo(pTag))
         Next
 
@@ -661,7 +661,7 @@ Partial Friend Class ScenarioManager
 
         'the JctTagRegister is only updated once per new scenario.
         For Each jTag In ActiveJctTagInfo.Keys
-            JctTagRegister.AddTag(jTag, s.FullPath, JctType:=ActiveJctTagInfo(jTag).Item2)
+            JctTagRegister.AddTag(jTag, s.FullPath, ObjJctType:=ActiveJctTagInfo(jTag).Item2)
             s.AddJctTagNameToList(CType(jTag, Int32), ActiveJctTagInfo(jTag).Item1, ActiveJctTagInfo(jTag).Item2)
         Next
 

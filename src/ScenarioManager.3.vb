@@ -14,7 +14,7 @@ Partial Friend Class ScenarioManager
 
         'Writes scenario settings
 
-        If EXE_Mode() Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next
 
 
         If ShowStatusMsgs Then
@@ -252,7 +252,7 @@ Partial Friend Class ScenarioManager
 
         ' When EXE_Mode() is true, a statement that raises an error is skipped and the save
         ' carries on, so the file can be partly written; otherwise the error reaches the caller.
-        If EXE_Mode() Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next
 
         StreamwWriter.WriteLine("Number of Scenarios= " & ToSTR(mvarNumScenarios))
 

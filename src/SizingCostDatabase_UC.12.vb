@@ -144,7 +144,7 @@ Partial Friend Class SizingCostDatabase_UC
                     End If
 
                     Select Case JctObj(pumps(m)).JctType
-                        Case jcttyp_SCREEN, jcttyp_CV, JunctionTypeEnum.PUMP, jcttyp_ORIFPLATE
+                        Case JunctionTypeEnum.SCREEN_LOSS, jcttyp_CV, JunctionTypeEnum.PUMP, JunctionTypeEnum.ORIFICE
                             offset += 1
                             Continue For
                         Case Else

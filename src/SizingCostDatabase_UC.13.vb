@@ -250,16 +250,16 @@ Partial Friend Class SizingCostDatabase_UC
 						' For control valves and pumps the name comes from CostDBs by column
 						' offset, not from header row 1. With the cost block starting at column 3,
 						' column 5 maps to CostDBs(1).
-						JctObj(JCTIndex(row)).AddCostDB(CostDBs(col - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), , False)
+						JctObj(JCTIndex(row)).AddCostDB(CostDBs(col - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), False)
 						For Each ddcIndex As Integer In ddcList
-							JctObj(ddcIndex).AddCostDB(CostDBs(col - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), , False)
+							JctObj(ddcIndex).AddCostDB(CostDBs(col - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), False)
 						Next ddcIndex
 					End If
 					
 					If selectedTab = dbObjectTypeEnum.dbJcts Then
-						JctObj(CInteger(GRD_DBAssignments.RowData(row),)).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), , False)
+						JctObj(CInteger(GRD_DBAssignments.RowData(row),)).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), False)
 						For Each ddcIndex As Integer In ddcList
-							JctObj(ddcIndex).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), , False)
+							JctObj(ddcIndex).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), False)
 						Next ddcIndex
 					End If
 				End If
@@ -324,7 +324,7 @@ Partial Friend Class SizingCostDatabase_UC
 						Dim colEndIndex As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
 						For colIndex As Integer = colStartIndex To colEndIndex
 							If GRD_DBAssignments.GetCellCheck(row, colIndex) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-								.AddCostDB(CostDBs(colIndex - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), , False)
+								.AddCostDB(CostDBs(colIndex - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), False)
 							End If
 						Next colIndex
 					End With
@@ -336,7 +336,7 @@ Partial Friend Class SizingCostDatabase_UC
 							Dim colEndIndex As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
 							For colIndex As Integer = colStartIndex To colEndIndex
 								If GRD_DBAssignments.GetCellCheck(row, colIndex) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-									.AddCostDB(CostDBs(colIndex - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), , False)
+									.AddCostDB(CostDBs(colIndex - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), False)
 								End If
 							Next colIndex
 						End With
@@ -350,7 +350,7 @@ Partial Friend Class SizingCostDatabase_UC
 						Dim colEndIndex As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
 						For colIndex As Integer = colStartIndex To colEndIndex
 							If GRD_DBAssignments.GetCellCheck(row, colIndex) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-								.AddCostDB(GRD_DBAssignments.TextMatrix(1, colIndex), , False)
+								.AddCostDB(GRD_DBAssignments.TextMatrix(1, colIndex), False)
 							End If
 						Next colIndex
 					End With
@@ -362,7 +362,7 @@ Partial Friend Class SizingCostDatabase_UC
 							Dim colEndIndex As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
 							For colIndex As Integer = colStartIndex To colEndIndex
 								If GRD_DBAssignments.GetCellCheck(row, colIndex) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-									.AddCostDB(GRD_DBAssignments.TextMatrix(1, colIndex), , False)
+									.AddCostDB(GRD_DBAssignments.TextMatrix(1, colIndex), False)
 								End If
 							Next colIndex
 						End With
@@ -410,7 +410,7 @@ Partial Friend Class SizingCostDatabase_UC
 					'    DB's in the group are also selected. If only the current cell is selected in 
 					'    the group, result same as earlier and it gets assigned what is selected in the current cell.
 					
-					JctObj(JCTIndex(row)).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), , True)
+					JctObj(JCTIndex(row)).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), True)
 					' The energy columns follow three leading columns and then the cost columns.
 					' With 4 cost and 2 energy databases, the energy checkboxes are columns 8 and
 					' 9.
@@ -436,7 +436,7 @@ Partial Friend Class SizingCostDatabase_UC
 								.AddCostDB("%ALL%", True)
 							End With
 						Else
-							JctObj(ddcIndex).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), , True)
+							JctObj(ddcIndex).AddCostDB(GRD_DBAssignments.TextMatrix(1, col), True)
 						End If
 					Next ddcIndex
 				End If
@@ -451,7 +451,7 @@ Partial Friend Class SizingCostDatabase_UC
 						Dim colEndIndex As Integer = 3 + CostDBs.Count + EnergyDBs.Count
 						For colIndex As Integer = colStartIndex To colEndIndex
 							If GRD_DBAssignments.GetCellCheck(row, colIndex) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-								.AddCostDB(GRD_DBAssignments.TextMatrix(1, colIndex), , True)
+								.AddCostDB(GRD_DBAssignments.TextMatrix(1, colIndex), True)
 							End If
 						Next colIndex
 					End With
@@ -463,7 +463,7 @@ Partial Friend Class SizingCostDatabase_UC
 							Dim colEndIndex As Integer = 3 + CostDBs.Count + EnergyDBs.Count
 							For colIndex As Integer = colStartIndex To colEndIndex
 								If GRD_DBAssignments.GetCellCheck(row, colIndex) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-									.AddCostDB(GRD_DBAssignments.TextMatrix(1, colIndex), , True)
+									.AddCostDB(GRD_DBAssignments.TextMatrix(1, colIndex), True)
 								End If
 							Next colIndex
 						End With

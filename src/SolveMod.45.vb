@@ -354,7 +354,7 @@ Partial Module SolveMod
         Dim JctNum As Integer
         For JctNum = 1 To MaxJctIndex
             Select Case JctObj(JctNum).JctType
-                Case JCT_CV
+                Case JunctionTypeEnum.CONTROL_VALVE
                     With JctObj(JctNum).JControlValve
                         Select Case .ValveType
                             Case CONTROL_VALVE_FLOW_RATE
@@ -400,7 +400,7 @@ Partial Module SolveMod
                         End If
                     End With
 
-                Case JCT_PM 'Pump
+                Case JunctionTypeEnum.PUMP 'Pump
                     With JctObj(JctNum).JPump
                         If .PumpType = PUMP_CONSTANTHEAD And UnitsExist(.DesignFlowHeadUnits) Then
                             ' The design value is multiplied by the parallel pump count, so 2

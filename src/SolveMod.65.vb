@@ -51,10 +51,10 @@ Partial Module SolveMod
 
                 ' Interior numbers are computed for the convection models and for buried pipes.
                 ' Other models keep their previous stored values.
-                If .HeatTransferModel = Pipe_HeatTransferModelENUM.Convection _
-                    Or .HeatTransferModel = Pipe_HeatTransferModelENUM.Convection_HeatFlux _
-                    Or .HeatTransferModel = Pipe_HeatTransferModelENUM.Convection_HeatTrace _
-                    Or .HeatTransferModel = Pipe_HeatTransferModelENUM.BuriedPipe Then
+                If .HeatTransferModel = HT.Convection _
+                    Or .HeatTransferModel = HT.Convection_HeatFlux _
+                    Or .HeatTransferModel = HT.Convection_HeatTrace _
+                    Or .HeatTransferModel = HT.BuriedPipe Then
 
                     'Inlet Calcs
                     RFOUT0 = PipeObj(p).OutputFlowPipe
@@ -82,9 +82,9 @@ Partial Module SolveMod
 
             ' Exterior numbers are computed only for the convection models, not for buried pipes,
             ' and only when the ambient film conductivity comes from an equation.
-            If (PipeObj(p).HeatTransferModel = Pipe_HeatTransferModelENUM.Convection _
-                Or PipeObj(p).HeatTransferModel = Pipe_HeatTransferModelENUM.Convection_HeatFlux _
-                Or PipeObj(p).HeatTransferModel = Pipe_HeatTransferModelENUM.Convection_HeatTrace) _
+            If (PipeObj(p).HeatTransferModel = HT.Convection _
+                Or PipeObj(p).HeatTransferModel = HT.Convection_HeatFlux _
+                Or PipeObj(p).HeatTransferModel = HT.Convection_HeatTrace) _
                 And PipeObj(p).HTResistance(HeatTransferResistance.AMBIENT_FILM).ConductivitySourceType = ConductivitySourceTypeEnum.EQUATION Then
                 ' The whole order from 2 to 5 is scanned without stopping, so JRes ends as the
                 ' last applied resistance in HTResistanceOrder.

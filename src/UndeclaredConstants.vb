@@ -40,14 +40,18 @@ Friend Module UndeclaredConstants
         End Get
     End Property
 
-    ''' <summary>Number of junction lists in the project (counted and reset by the optimisation dialogs).</summary>
-    Friend NumberOfProjectJctLists As Integer
-
     ''' <summary>Return code of ChkPipeAndJctCostDBs: 0 is no error (as its comment says).</summary>
     Friend Const NoError As Integer = 0
 
     ''' <summary>Position of an assigned flow junction: inflow or outflow. Guess: 0 and 1, the two values the code stores.</summary>
     Friend Const PosInflow As Integer = 0
     Friend Const PosOutflow As Integer = 1
+
+End Module
+
+Partial Friend Module Optimization_Mod
+
+    ''' <summary>Number of junction lists in the project (counted and reset by the optimisation dialogs).</summary>
+    Friend NumberOfProjectJctLists As Integer
 
 End Module

@@ -283,6 +283,11 @@ Namespace DevExpress.XtraTreeList.Nodes
             Expanded = False
         End Sub
 
+        ''' <summary>Collapses the node; this stand-in draws no animation.</summary>
+        Public Sub Collapse(animate As Boolean)
+            Expanded = False
+        End Sub
+
         Public Sub ExpandAll()
             Expanded = True
             If _nodes IsNot Nothing Then
