@@ -6,6 +6,7 @@ Partial Class CheckValve_Form
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.TAB_Sizing = New RENVEVIATabPage()
         Me.BTN_ClearText = New System.Windows.Forms.Button()
         Me.TXT_Notes = New System.Windows.Forms.TextBox()

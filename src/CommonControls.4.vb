@@ -522,7 +522,7 @@ Partial Module CommonControls
             ShowMessage(msg.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         Else
             'Changes Mouse Pointer to display Hourglass
-            Cursor.Current = Cursors.WaitCursor
+            System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
             LocalListBox = New RENVEVIAListBox
             TransferTreeViewToListBox(LocalTVW, LocalListBox, NumLeadingSpaces, ShowFullPath)
@@ -540,7 +540,7 @@ Partial Module CommonControls
 
             FileClose(FileIndex)
 
-            Cursor.Current = Cursors.Default 'Changes Mouse Pointer back to normal
+            System.Windows.Forms.Cursor.Current = Cursors.Default 'Changes Mouse Pointer back to normal
         End If
     End Sub
 

@@ -206,7 +206,7 @@ Partial Module CommonRootFinders
             ' the current variable. For example, a bracket [0.998, 1.002] has a half width of
             ' 0.002.
             If Math.Abs(Me.ObjAt(Me.CurrentEval_Index)) = 0 _
-                OrElse (Math.Abs(Me.VarAt(Me.BracketHigh_Index) - Me.VarAt(Me.BracketLow_Index)) / 2 <= Me._ReqTolerance(Me.VarAt(Me.CurrentEval_Index))) Then
+                OrElse (Math.Abs(Me.VarAt(Me.BracketHigh_Index) - Me.VarAt(Me.BracketLow_Index)) / 2 <= Me.BracketTolerance(Me.VarAt(Me.CurrentEval_Index))) Then
 
                 Return True
 
@@ -908,7 +908,7 @@ Partial Module CommonRootFinders
             ' Refreshes the tolerance that CalcNextIteration reads. _BisectWidth is already half
             ' the bracket, so the width test below compares a quarter of the bracket with the
             ' tolerance: best 1 and contra 3 give a tested value of 0.5.
-            Me._BracketTolerance = Me._ReqTolerance(Me.VarAt(Me._BestPoint_Index))
+            Me._BracketTolerance = Me.BracketTolerance(Me.VarAt(Me._BestPoint_Index))
 
             If Me.ObjAt(Me.CurrentEval_Index) = 0 Then
                 Return True
@@ -1209,7 +1209,7 @@ Partial Module CommonRootFinders
             'here the tangent line slope is checked to make sure that the Newton step is taking the
             'function closer to the root.  If it is not, too large, the Bisection method is used,
 
-            If Math.Abs(Me._DeltaOld) < Me._ReqTolerance(Me.VarAt(iCaseA)) Then LargeTangentStep = True
+            If Math.Abs(Me._DeltaOld) < Me.BracketTolerance(Me.VarAt(iCaseA)) Then LargeTangentStep = True
 
             ' A step before last shorter than the tolerance also forces bisection, through
             ' LargeTangentStep.
@@ -1415,7 +1415,7 @@ Partial Module CommonRootFinders
             ' Abs makes the half-width test work even though low and high are ordered by sign
             ' rather than by variable.
             If Math.Abs(Me.ObjAt(Me.CurrentEval_Index)) = 0 OrElse _
-                (Math.Abs(Me.VarAt(Me.BracketHigh_Index) - Me.VarAt(Me.BracketLow_Index)) / 2 <= Me._ReqTolerance(Me.VarAt(Me.CurrentEval_Index))) Then
+                (Math.Abs(Me.VarAt(Me.BracketHigh_Index) - Me.VarAt(Me.BracketLow_Index)) / 2 <= Me.BracketTolerance(Me.VarAt(Me.CurrentEval_Index))) Then
                 Return True
 
             Else

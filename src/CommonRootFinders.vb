@@ -236,7 +236,7 @@ Partial Module CommonRootFinders
                 If IterationCount > 1 Then
                     ' A step counts as no progress when half the distance between the last two
                     ' variables is within Tol of the current variable.
-                    If Math.Abs((Me.VarAt(PreviousEval_Index) - Me.VarAt(CurrentEval_Index)) / 2) <= Me.Tol(Me.VarAt(CurrentEval_Index)) Then
+                    If Math.Abs((Me.VarAt(PreviousEval_Index) - Me.VarAt(CurrentEval_Index)) / 2) <= Me.BracketTolerance(Me.VarAt(CurrentEval_Index)) Then
                         'No progress observed
                         _NoProgressCounter += 1
                     Else
@@ -316,7 +316,7 @@ Partial Module CommonRootFinders
                         Return True
                     Else
                         'found edge of defined region
-                        If (Math.Abs(Me.VarAt(BracketMid_Index) - Me.VarAt(BracketValid_Index)) / 2) <= Me.Tol(Me.VarAt(BracketMid_Index)) Then
+                        If (Math.Abs(Me.VarAt(BracketMid_Index) - Me.VarAt(BracketValid_Index)) / 2) <= Me.BracketTolerance(Me.VarAt(BracketMid_Index)) Then
                             'Variables are about the same
                             Me.IterationError = RootFinderErrorEnum.EdgeOfDefinedRegionLocated
                             Return False 'This will cause a failure in the bracketing search since the edge of the defined function has been reached.

@@ -358,7 +358,7 @@ ErrHand:
                         If Not EmptyString(.RawDataFileName) Then
                             Dim DataSetIndex As Integer = RawDataManager.GetDataSetIndex(.RawDataFileName)
                             If DataSetIndex > 0 Then
-                                Print(FileUnit, "," & RawDataManager.DataSet(DataSetIndex).BuildDataSetData(True))
+                                Print(FileUnit, "," & RawDataManager.RawDataSet(DataSetIndex).BuildDataSetData(True))
                             Else
                                 Print(FileUnit, ",None")
                             End If
@@ -373,7 +373,7 @@ ErrHand:
             ' count of 0 below means no data set follows.
             Print(FileUnit, "," & ToSTR(1))
             Dim DataSetIndex As Integer = RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName)
-            Print(FileUnit, "," & RawDataManager.DataSet(DataSetIndex).BuildDataSetData(True))
+            Print(FileUnit, "," & RawDataManager.RawDataSet(DataSetIndex).BuildDataSetData(True))
         Else
             Print(FileUnit, "," & ToSTR(0))
         End If

@@ -452,7 +452,7 @@ Friend Class DBManage_Insulation_Form
                                 LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
                                 LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(IND_P, True) & " (" & .PropertyUnits(IND_P) & ") vs. " & sTitle, -1)
                                 LST_Properties.RENVEVIAListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data", -1)
-                                Dim Str_Renamed() As String = .RawDataSet.DataList(X_Ind, True, sepTypeEnum.sepTypeTab, True, False, False)
+                                Dim Str_Renamed As String = .RawDataSet.DataList(X_Ind, True, sepTypeEnum.sepTypeTab, True, False, False)
                                 AddStringArrayToListBox(LST_Properties, Str_Renamed, True)
                             End If
                     End Select

@@ -104,9 +104,9 @@ Friend Class DesignRequirement
                 Text = Text + " Overall"
         End Select
         If OneLine Then
-            Text = Text + " " + GetConstraintMaxMinText(mvarLocalConstraintManager.Item(mvarConstraintIndex(ParamIndex)))
+            Text = Text + " " + GetConstraintMaxMinText(mvarLocalConstraintManager.ConstraintMinMax(mvarConstraintIndex(ParamIndex)))
         Else
-            Text = Text + vbCrLf + GetConstraintMaxMinText(mvarLocalConstraintManager.Item(mvarConstraintIndex(ParamIndex)))
+            Text = Text + vbCrLf + GetConstraintMaxMinText(mvarLocalConstraintManager.ConstraintMinMax(mvarConstraintIndex(ParamIndex)))
         End If
         ' A value of exactly 0 is left out of the text, so it shows the same as no value.
         If mvarConstraintValue(ParamIndex) <> 0 Then

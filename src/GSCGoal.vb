@@ -249,7 +249,7 @@ Friend Class GSCGoal
                 BaseUnit = UnitFamily(GoalUnitFamily).BaseUnit
             Else
                 'use solve unit for other units
-                BaseUnit = UnitFamily(GoalUnitFamily).SolveUnit
+                BaseUnit = UnitFamily(GoalUnitFamily).BaseUnit
             End If
 
             'get unit conversion factor for efficiency of converting goal values to solver units

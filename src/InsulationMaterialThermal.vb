@@ -71,10 +71,10 @@ Friend Class InsulationMaterialThermal
                                             ' A constant conductivity is converted to Btu/hr-ft-R
                                             ' here. The -1 written in the other branches means no
                                             ' constant applies for that resistance.
-                                            PipeObj.Item(i).WallConductivityConstantData(2) = .Conductivity * Convert_To_Btu_p_hr_ft_R(PipeObj.Item(i).ConductivityUnits)
+                                            PipeObj(i).WallConductivityConstantData(2) = .Conductivity * Convert_To_Btu_p_hr_ft_R(PipeObj(i).ConductivityUnits)
                                         Case 1
-                                            PipeObj.Item(i).WallConductivityConstantData(2) = -1
-                                            MatName = PipeObj.Item(i).Material
+                                            PipeObj(i).WallConductivityConstantData(2) = -1
+                                            MatName = PipeObj(i).Material
                                             ' A result of 0 means the material is not registered
                                             ' yet. AddItem appends it, so its index is the new
                                             ' count. Each (type, name) pair is stored once,
@@ -84,7 +84,7 @@ Friend Class InsulationMaterialThermal
                                                 AddItem(MatName, 0)
                                                 cndx = mvarNumMaterials
                                             End If
-                                            PipeObj.Item(i).WallConductivityIndex(2) = cndx
+                                            PipeObj(i).WallConductivityIndex(2) = cndx
                                         ' Source type 2 is not handled for the wall, so that
                                         ' resistance's constant and index are left unchanged.
                                         Case 2
@@ -102,13 +102,13 @@ Friend Class InsulationMaterialThermal
                                     If .Applied Then
                                         Select Case .ConductivitySourceType
                                             Case 0
-                                                PipeObj.Item(i).WallConductivityConstantData(J) = .Conductivity * Convert_To_Btu_p_hr_ft_R(PipeObj.Item(i).ConductivityUnits)
+                                                PipeObj(i).WallConductivityConstantData(J) = .Conductivity * Convert_To_Btu_p_hr_ft_R(PipeObj(i).ConductivityUnits)
                                             Case 1
-                                                PipeObj.Item(i).WallConductivityConstantData(J) = -1
+                                                PipeObj(i).WallConductivityConstantData(J) = -1
                                                 MatName = .SolverConductivitySourceName
                                                 'IT IS POSSIBLE THAT THE PIPE LIBRARY HAS BEEN CHANGED SO THAT THE MATERIAL NO LONGER EXISTS FOR THIS PIPE
                                                 'OR MATERIAL HAS BEEN DELETED. IN THAT CASE, ADIABATIC WILL ALSO BE USED
-                                                With PipeObj.Item(i)
+                                                With PipeObj(i)
                                                     ' The three returned indices are the material, size
                                                     ' and type positions in the pipe library. If any of
                                                     ' them is 0, MatName keeps the layer's own source
@@ -116,7 +116,7 @@ Friend Class InsulationMaterialThermal
                                                     GetPipeMST(.Material, .Size, .MaterialType, procIndexMat, ProcIndexSize, pTypeIndex)
                                                 End With
                                                 If procIndexMat > 0 And ProcIndexSize > 0 And pTypeIndex > 0 Then
-                                                    With PipeMaterialList.Item(procIndexMat).PipeSize(ProcIndexSize).PipeType(pTypeIndex)
+                                                    With PipeMaterialList(procIndexMat).PipeSize(ProcIndexSize).PipeType(pTypeIndex)
                                                         'Get rid of the source
                                                         dsn = .InsulationDataSetIndex(MatName, -1, True)
                                                         MatName = .InsulationMaterialName(dsn)
@@ -127,16 +127,16 @@ Friend Class InsulationMaterialThermal
                                                     AddItem(MatName, 1)
                                                     cndx = mvarNumMaterials
                                                 End If
-                                                PipeObj.Item(i).WallConductivityIndex(J) = cndx
+                                                PipeObj(i).WallConductivityIndex(J) = cndx
                                             Case 2
-                                                PipeObj.Item(i).WallConductivityConstantData(J) = -1
+                                                PipeObj(i).WallConductivityConstantData(J) = -1
                                                 MatName = .SolverConductivitySourceName
                                                 cndx = ConductivitySourceIndex(MatName, 1)
                                                 If cndx = 0 Then
                                                     AddItem(MatName, 1)
                                                     cndx = mvarNumMaterials
                                                 End If
-                                                PipeObj.Item(i).WallConductivityIndex(J) = cndx
+                                                PipeObj(i).WallConductivityIndex(J) = cndx
                                         End Select
                                     Else
                                         PipeObj(i).WallConductivityConstantData(J) = -1

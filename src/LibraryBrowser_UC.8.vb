@@ -332,7 +332,7 @@ Partial Public Class LibraryBrowser_UC
                 End If
                 'Reset the DB array values
                 For i As Integer = CInt(DatabaseObject.dbFieldTypes.dbFieldFluids) To 24
-                    ConnectedLibraries.Item(libNode.Name).DataValue(i) = 0
+                    ConnectedLibraries.Item(libNode.Name).DBField(i) = 0
                 Next
                 'Loop through the subnodes
                 For Each subNode As TreeNode In libNode.Nodes
@@ -356,9 +356,9 @@ Partial Public Class LibraryBrowser_UC
                             If contentNode.Checked Then
                                 ' If two items map to the same field, the later item in the
                                 ' tree decides its value.
-                                ConnectedLibraries.Item(libNode.Name).DataValue(CInt(GetDBFieldTypeFromNodeData(ContentInfo))) = 1
+                                ConnectedLibraries.Item(libNode.Name).DBField(CInt(GetDBFieldTypeFromNodeData(ContentInfo))) = 1
                             Else
-                                ConnectedLibraries.Item(libNode.Name).DataValue(CInt(GetDBFieldTypeFromNodeData(ContentInfo))) = 0
+                                ConnectedLibraries.Item(libNode.Name).DBField(CInt(GetDBFieldTypeFromNodeData(ContentInfo))) = 0
                             End If
                         Next
                     ElseIf myContent.ContentType = -1 Then
@@ -386,22 +386,22 @@ Partial Public Class LibraryBrowser_UC
                                     For i As Integer = CInt(DatabaseObject.dbFieldTypes.dbFieldFluids) To 24
                                         ' libSubSubNode.Name equals costLib.Description here,
                                         ' because the lookup above matched on it.
-                                        ConnectedLibraries.Item(libSubSubNode.Name).DataValue(i) = 0
+                                        ConnectedLibraries.Item(libSubSubNode.Name).DBField(i) = 0
                                     Next
                                     If costLib.Contents.Contains("[PIPE COST DATA]") Then
-                                        ConnectedLibraries.Item(costLib.Description).DataValue(12) = 1
+                                        ConnectedLibraries.Item(costLib.Description).DBField(12) = 1
                                     End If
                                     If costLib.Contents.Contains("[ADDITIONAL LOSS COST DATA]") Then
-                                        ConnectedLibraries.Item(costLib.Description).DataValue(13) = 1
+                                        ConnectedLibraries.Item(costLib.Description).DBField(13) = 1
                                     End If
                                     If costLib.Contents.Contains("[COMPONENT COST DATA]") Then
-                                        ConnectedLibraries.Item(costLib.Description).DataValue(11) = 1
+                                        ConnectedLibraries.Item(costLib.Description).DBField(11) = 1
                                     End If
                                     If costLib.Contents.Contains("[ENERGY COST DATA]") Then
-                                        ConnectedLibraries.Item(costLib.Description).DataValue(15) = 1
+                                        ConnectedLibraries.Item(costLib.Description).DBField(15) = 1
                                     End If
                                     If costLib.Contents.Contains("[COST SCALE TABLES]") Then
-                                        ConnectedLibraries.Item(costLib.Description).DataValue(14) = 1
+                                        ConnectedLibraries.Item(costLib.Description).DBField(14) = 1
                                     End If
                                 End If
                             ElseIf libSubSubNode.Checked AndAlso ConnectedLibraries.ContainsKey(libSubSubNode.Name) Then
@@ -416,12 +416,12 @@ Partial Public Class LibraryBrowser_UC
 
                     Else
                         If subNode.Checked Then
-                            ConnectedLibraries.Item(libNode.Name).DataValue(CInt(GetDBFieldTypeFromNodeData(myContent))) = 1
+                            ConnectedLibraries.Item(libNode.Name).DBField(CInt(GetDBFieldTypeFromNodeData(myContent))) = 1
                         Else
                             ' A hidden content type is left alone here because its value is
                             ' copied from ComponentData after this loop.
                             If Not (HideContentTypes.Contains(CType(subNode.Tag, NodeData).ContentType)) Then
-                                ConnectedLibraries.Item(libNode.Name).DataValue(CInt(GetDBFieldTypeFromNodeData(myContent))) = 0 'Uncheck this value in the case that it was getting checked because of the cost contents.
+                                ConnectedLibraries.Item(libNode.Name).DBField(CInt(GetDBFieldTypeFromNodeData(myContent))) = 0 'Uncheck this value in the case that it was getting checked because of the cost contents.
                             End If
                         End If
                     End If
@@ -440,8 +440,8 @@ Partial Public Class LibraryBrowser_UC
                     Next
                     If libIndex > -1 Then
                         For Each ContentType As ContentType In HideContentTypes
-                            ConnectedLibraries(libNode.Name).DataValue(CInt(GetDBFieldTypeFromContentType(ContentType))) =
-                                ComponentData.DatabaseObj(libIndex).DataValue(CInt(GetDBFieldTypeFromContentType(ContentType)))
+                            ConnectedLibraries(libNode.Name).DBField(CInt(GetDBFieldTypeFromContentType(ContentType))) =
+                                ComponentData.DatabaseObj(libIndex).DBField(CInt(GetDBFieldTypeFromContentType(ContentType)))
                         Next
                     End If
                 End If

@@ -1560,7 +1560,7 @@ NextNode:
         Else
             ' A junction whose raw data file is "None" is not flagged. Otherwise a curve needs at
             ' least 3 points.
-            If (JctObj(JctIndex).RawDataFileName <> "None") AndAlso (ComponentData.RawDataManager.Item(ComponentData.RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName)).NumDataPoints < 3) Then
+            If (JctObj(JctIndex).RawDataFileName <> "None") AndAlso (ComponentData.RawDataManager.RawDataSet(ComponentData.RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName)).NumDataPoints < 3) Then
                 Return True
             Else
                 Return False
@@ -1609,7 +1609,7 @@ NextNode:
 
             rdsName = JctObj(Jctindex).RawDataFileName
             If rdsName <> "None" Then
-                rdsUsed = ComponentData.RawDataManager.Item(ComponentData.RawDataManager.GetDataSetIndex(rdsName))
+                rdsUsed = ComponentData.RawDataManager.RawDataSet(ComponentData.RawDataManager.GetDataSetIndex(rdsName))
                 MaxLossEntered = rdsUsed.GetMaxYValue(1)
                 ' The allowed loss at zero flow is 5% of the largest loss entered. For example, a
                 ' maximum of 40 gives a tolerance of 2, so a zero-flow loss of 2.5 is flagged.
@@ -1746,7 +1746,7 @@ NextNode:
                             End If
                     End Select
                 ElseIf .CurveFitType = GlobalDeclarations.curvefittypeEnums.curvefittypeXYInterpolation Then
-                    With ComponentData.RawDataManager.Item(ComponentData.RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName))
+                    With ComponentData.RawDataManager.RawDataSet(ComponentData.RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName))
                         'Needed to implement the check for at least 2 datapoints since must loop from 1 to 0.
                         If .NumValidYDataPoints(1) < 2 Then Return True
                         For i = 1 To (.NumValidYDataPoints(1) - 1)

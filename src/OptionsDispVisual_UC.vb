@@ -52,7 +52,7 @@ Friend Class OptionsDispVisual_UC
         CMB_VisualTheme.BindStart()
 
         Dim currentThemeFound = False
-        For Each name In AFTtoDevExprThemeNames.Keys
+        For Each name As String In AFTtoDevExprThemeNames.Keys
             ' Default is inserted at index 0 so it heads the list whatever the key order; other
             ' names are appended in the dictionary's enumeration order.
             If name = "Default" Then

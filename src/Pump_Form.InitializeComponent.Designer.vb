@@ -6,6 +6,7 @@ Partial Class Pump_Form
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.LBL_ImpellerTrimUnits = New System.Windows.Forms.Label()
         Me.CMB_CloseVelocityUnits = New SelteVel()
         Me.OPT_Type_VolumetricFlowFixed = New System.Windows.Forms.RadioButton()

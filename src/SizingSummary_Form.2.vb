@@ -153,8 +153,8 @@ Partial Friend Class SizingSummary_Form
         Dim KeyString As String
         Dim i As Integer
         Dim CostItemIndex As Integer
-        With ComponentData
-            Select Case .DatabaseObj(DBIndex).DBCategory
+        With ComponentData.DatabaseObj(DBIndex)
+            Select Case .DBCategory
                 Case DatabaseCategoryEnum.CostDBCtgryJctCostByItemTable, DatabaseCategoryEnum.CostDBCtgryJctCostByItemGrid
                     For j As Integer = 1 To MaxJctIndex
                         JctIndx = JctIndexes(j)
@@ -257,8 +257,8 @@ Partial Friend Class SizingSummary_Form
         Dim CostItemIndex As Integer
         Dim TagNode As DiagramTreeNode
 
-        With ComponentData
-            Select Case .DatabaseObj(DBIndex).DBCategory
+        With ComponentData.DatabaseObj(DBIndex)
+            Select Case .DBCategory
 
                 Case DatabaseCategoryEnum.CostDBCtgryJctCostByItemTable, DatabaseCategoryEnum.CostDBCtgryJctCostByItemGrid
                     'Add cost items for junctions in optimization
@@ -395,8 +395,8 @@ Partial Friend Class SizingSummary_Form
         Dim AddLossID As Integer, AddLossIndex As Integer, AddLossName As String
         Dim CostItemIndex As Integer
 
-        With ComponentData
-            Select Case .DatabaseObj(DBIndex).DBCategory
+        With ComponentData.DatabaseObj(DBIndex)
+            Select Case .DBCategory
                 Case DatabaseCategoryEnum.CostDBCtgryPipeCostByItemTable, DatabaseCategoryEnum.CostDBCtgryPipeCostByItemGrid
                     ' The first pass covers pipes in size-range sets that use this database. The
                     ' second pass covers discrete pipes (OptimizeFlag 2), which are checked

@@ -6,6 +6,7 @@ Partial Class Tank_Form
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.CMB_EventOperator_SecondEvent = New RENVEVIAComboBox()
         Me.LBL_EventParameter_SecondEvent = New System.Windows.Forms.Label()
         Me.LBL_EventValue_SecondEvent = New System.Windows.Forms.Label()

@@ -123,7 +123,7 @@ Partial Module Units_Mod
                 ' active unit works, keep it current
             Else
                 ' disabled/hidden, so reset to default
-                ParameterData.PreferredUnits(i) = UnitFamily(i).Defaults(ParameterData.UnitSystem)
+                ParameterData.PreferredUnits(i) = UnitFamily(i).DefaultUnits(ParameterData.UnitSystem)
             End If
         Next
 
@@ -149,7 +149,7 @@ Partial Module Units_Mod
         FileOpen(iFreeFile, FileName, OpenMode.Output, , , -1)
         For i = 0 To NumUnitFamilies - 1
             s = "Unit Family:,"
-            s &= UnitFamily(i).FamilyName & " (" & UnitFamily(i).UnitSystemName(unitsystemEnum.unitsystemEnglish) & " - " & UnitFamily(i).UnitSystemName(unitsystemEnum.unitsystemSI) & ")"
+            s &= UnitFamily(i).FamilyName & " (" & UnitFamily(i).DefaultUnits(unitsystemEnum.unitsystemEnglish) & " - " & UnitFamily(i).DefaultUnits(unitsystemEnum.unitsystemSI) & ")"
 
             PrintLine(iFreeFile, s)
 
@@ -181,7 +181,7 @@ Partial Module Units_Mod
             ' Both Defaults entries are checked, and only a default that is not Common gets a
             ' line.
             For k = 1 To 2
-                Dim sPreferred As String = UnitFamily(i).Defaults(k)
+                Dim sPreferred As String = UnitFamily(i).DefaultUnits(k)
                 Dim iIndex As Integer = GetUnitIndex(i, sPreferred)
                 If UnitFamily(i).UnitType(iIndex).CommonLevel = unitcommonlevelEnum.unitcommonlevelCommon Then
                 Else

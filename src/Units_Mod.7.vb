@@ -468,7 +468,7 @@ Partial Module Units_Mod
         If FoundIndex >= 0 Then
             LocalList.SelectedIndex = FoundIndex
         Else
-            FoundIndex = Find_ListBox_ListIndex(LocalList, UnitFamily(UnitType).UnitPresetValue(ComponentData.ParameterData.UnitSystem), False, False)
+            FoundIndex = Find_ListBox_ListIndex(LocalList, UnitFamily(UnitType).DefaultUnits(ComponentData.ParameterData.UnitSystem), False, False)
             If FoundIndex >= 0 Then
                 LocalList.SelectedIndex = FoundIndex
             Else
@@ -510,7 +510,7 @@ Partial Module Units_Mod
             If FoundIndex >= 0 Then
                 LocalCombo.SelectedItem = LocalCombo.RENVEVIAList(FoundIndex)
             Else
-                FoundIndex = LocalCombo.RENVEVIAListGetIndex(UnitFamily(UnitType).UnitPresetValue(ComponentData.ParameterData.UnitSystem))
+                FoundIndex = LocalCombo.RENVEVIAListGetIndex(UnitFamily(UnitType).DefaultUnits(ComponentData.ParameterData.UnitSystem))
                 If FoundIndex >= 0 Then
                     LocalCombo.SelectedItem = LocalCombo.RENVEVIAList(FoundIndex)
                 Else

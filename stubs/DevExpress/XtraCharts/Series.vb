@@ -30,6 +30,11 @@ Namespace DevExpress.XtraCharts
             _isEmpty = _values.Length = 0
         End Sub
 
+        ''' <summary>A point whose values come as text or other objects; each is read as a number.</summary>
+        Public Sub New(argument As Object, ParamArray values As Object())
+            Me.New(argument, If(values, New Object() {}).Select(Function(v) Convert.ToDouble(v, Globalization.CultureInfo.CurrentCulture)).ToArray())
+        End Sub
+
         Public Sub New(argument As Object)
             _argument = argument
             _values = New Double() {}

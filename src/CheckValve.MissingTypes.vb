@@ -1,0 +1,74 @@
+' Stands in for the enumerations that the program's code names as CheckValve.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Class CheckValve
+    ''' <summary>Used in CheckValve.5.vb.</summary>
+    Public Enum checkvaleEntranceCorrectionType
+        MfrSupplied
+    End Enum
+    ''' <summary>Used in CheckValve.5.vb.</summary>
+    Public Enum checkvalveBaseAreaType
+        ValveArea
+        ValveOrificeArea
+        UserArea
+        CoIncident
+        ReducedAreaUpstream
+        ReducedAreaDownstream
+    End Enum
+    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    Public Enum checkvalveBaseAreaTypeEnum
+        checkvalvebaseareaOutletDiameter
+        checkvalvebaseareaUserArea
+    End Enum
+    ''' <summary>Used in CheckValve.5.vb.</summary>
+    Public Enum checkvalveCurveFitType
+        Constants
+        Deceleration
+        TableOfPoints
+    End Enum
+    ''' <summary>Used in CheckValve.5.vb.</summary>
+    Public Enum checkvalveFlowVariable
+        VolFlowRate
+        MassFlowRate
+        Velocity
+        ReynoldsNo
+    End Enum
+    ''' <summary>Used in CheckValve.5.vb.</summary>
+    Public Enum checkvalveLossModel
+        CheckLosses
+        KvLosses
+        KFactorLosses
+        KVariableLosses
+        ResistanceCurveLosses
+    End Enum
+    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    Public Enum checkvalveLossTypeEnum
+        checkvalvelossCv
+        checkvalvelossKvConstant
+        checkvalvelossKconstant
+        checkvalvelossResistanceCurve
+        checkvalvelossK
+    End Enum
+    ''' <summary>Used in CheckValve.5.vb.</summary>
+    Public Enum checkvalveOptimizationType
+        Sized
+        OptimizeWithCost
+        ReportOnly
+    End Enum
+    ''' <summary>Used in CheckValve.5.vb.</summary>
+    Public Enum checkvalvePressureType
+        HeadLoss
+    End Enum
+    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    Public Enum checkvalveStateEnum
+        checkvalvestateOpen
+    End Enum
+    ''' <summary>Used in CheckValve.5.vb.</summary>
+    Public Enum checkvalveTransientSpecialCondition
+        NA
+        None
+        IgnoreTransient
+        InfinitePipe
+    End Enum
+End Class

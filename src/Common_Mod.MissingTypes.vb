@@ -1,0 +1,12 @@
+' Stands in for the enumerations that the program's code names as Common_Mod.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Module Common_Mod
+    ''' <summary>Used in Scenario.22.vb.</summary>
+    Public Enum runmodenum
+        runmodsteady
+        runmodtransient
+        runmodsstransient
+    End Enum
+End Module

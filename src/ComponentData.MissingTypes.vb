@@ -1,0 +1,283 @@
+' Stands in for the enumerations that the program's code names as ComponentData.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Module ComponentData
+    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    Public Enum AccelerationTypeEnum
+        GravityConstant
+        Rotational
+    End Enum
+    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    Public Enum alertStateEnum
+        Alert
+    End Enum
+    ''' <summary>Used in GraphData_Form.15.vb, SOLVMOD2.vb, SizingDesignRequirements_UC.9.vb.</summary>
+    Public Enum componentTypeEnum
+        eJCT_REGULATOR
+        eJCT_PUMP_REGULATOR
+        eJCT_CONTROL_VALVE
+        eJCT_PUMP_ADV_SYS
+        eJCT_ASSIGNED_PRESSURE
+        eJCT_TANK_SIMPLE
+        eJCT_RESERVOIR
+        eJCT_SINK
+        ComponentType_Spray
+        ComponentType_ReliefValve
+        PumpComponentType
+        ControlValveComponentType
+    End Enum
+    ''' <summary>Used in SolveMod.76.vb.</summary>
+    Public Enum CompTypeEnum
+        Compressor
+        Pump
+        ControlValve
+    End Enum
+    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    Public Enum ConnectionEndEnum
+        connInlet
+        connOutlet
+    End Enum
+    ''' <summary>Used in ExcelExportManager.9.vb.</summary>
+    Public Enum ConstraintIndexEnum
+        Min
+    End Enum
+    ''' <summary>Used in Valve_Form.15.vb.</summary>
+    Public Enum copyJctEnum
+        copyJctEverythingExceptNames
+    End Enum
+    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    Public Enum CustomFluidDBFile
+        RENVEVIAStandard
+    End Enum
+    ''' <summary>Used in Start_Form.vb.</summary>
+    Public Enum CVOptParametersEnum
+        valvept_interval
+    End Enum
+    ''' <summary>Used in SOLVMOD2.27.vb.</summary>
+    Public Enum DatabaseMode
+        langChemPak
+        langRefProp
+    End Enum
+    ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+    Public Enum DataManagementConstants
+        UseFileNotInMemory
+        RemoveData
+    End Enum
+    ''' <summary>Used in ScenarioManager.5.vb.</summary>
+    Public Enum DemoStatusEnum
+        DemoStatusNone
+    End Enum
+    ''' <summary>Used in Branch_Form.6.vb.</summary>
+    Public Enum DesignAlertsEnum
+        DesignAlertCaution
+    End Enum
+    ''' <summary>Used in Workspace_Mod.15.vb.</summary>
+    Public Enum dlgGridLineStyleEnum
+        gsSolid
+        gsDash
+        gsDot
+        gsDashDot
+        gsDashDotDot
+    End Enum
+    ''' <summary>Used in NominalDiameter_Form.vb.</summary>
+    Public Enum eDataTypes
+        et_AbsolutePressure
+    End Enum
+    ''' <summary>Used in NominalDiameter_Form.vb.</summary>
+    Public Enum eGeometry
+        CYLINDRICAL
+        ELBOW
+        RECTANGULAR
+        ROUND_DUCT
+        DUCT
+    End Enum
+    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    Public Enum FluidAccuracyEnum
+        HighAccuracy
+        LowAccuracy
+    End Enum
+    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    Public Enum FluidDatabase
+        RENVEVIAStandard
+        ChempakDB
+        ASME1967
+        REFPROP
+    End Enum
+    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    Public Enum FluidDatabaseSource
+        STANDARD
+        CHEMPAK
+        ASME_STEAM
+        REFPROP
+    End Enum
+    ''' <summary>Used in DesignAlert.vb.</summary>
+    Public Enum forceSumOutputParams_HeaderOnly
+        fluidforce
+        requiredforce
+        nominalforce
+    End Enum
+    ''' <summary>Used in SolveMod.7.vb.</summary>
+    Public Enum Jct
+        JctTypeEnum
+    End Enum
+    ''' <summary>Used in DesignAlert.vb.</summary>
+    Public Enum jctOutputParams_HeaderOnly
+        psia_Inlet
+        psia_Outlet
+        psig_Inlet
+        psig_Outlet
+        Pressure_Drop
+        Pressure_Drop_W
+        Pressure_Rise
+        Pressure_Rise_W
+        jctOutputParams_head_head_oft_Inlet
+        jctOutputParams_head_head_oft_Outlet
+        pressure_head_oft_Inlet
+        pressure_head_oft_Outlet
+    End Enum
+    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    Public Enum JctSpecialCondition
+        VirtualVRVMAXIMUM
+    End Enum
+    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    Public Enum JunctionLossesType
+        KFACTOR
+        Cv
+        BrooksFlowRate
+        GPSASTD787
+    End Enum
+    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    Public Enum JunctionStatusEnum
+        STAT_FULL_OPEN_1
+        STAT_FULL_OPEN_2
+    End Enum
+    ''' <summary>Used in SOLVMOD2.vb.</summary>
+    Public Enum KFactorRadioEnum
+        radRho
+        radVelocity
+    End Enum
+    ''' <summary>Used in SOLVMOD2.vb.</summary>
+    Public Enum KFactorTypeEnum
+        GenericCurveFit
+        UseCurveFitData
+    End Enum
+    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    Public Enum MixtureFractionEnum
+        MassFractionType
+        MoleFractionType
+    End Enum
+    ''' <summary>Used in Start_Form.vb.</summary>
+    Public Enum OptParametersEnum
+        pump_datum_el
+    End Enum
+    ''' <summary>Used in Workspace_Layers_UC.5.vb.</summary>
+    Public Enum OutputStyleEnum
+        outputAll
+    End Enum
+    ''' <summary>Used in SolutionProgress_Form.vb.</summary>
+    Public Enum outputTypeStyle
+        PRINTOUTPUT
+    End Enum
+    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    Public Enum overwriteCode
+        DoNotOverwrite
+        OverwriteRaw
+        ChangeRef
+    End Enum
+    ''' <summary>Used in DesignAlert.vb.</summary>
+    Public Enum PipeOutputParams_HeaderOnly
+        FlowRate_lbm_s
+        FlowRate_cfs
+        Velocity
+        Pressure_psia_Avg
+        Pressure_psia_Max_W
+        Pressure_psig_Avg
+        Pressure_psig_Max
+        Pressure_psig_Max_W
+        Pressure_psig_Min
+        Pressure_psig_Min_W
+        Gradient_Psi_per_ft
+        Level
+        Temp_K_Avg
+        Temp_K_Max
+        Temp_K_Max_W
+        Temp_K_Min
+        Temp_K_Min_W
+        Temp_F_Avg
+        Temp_F_Max
+        Temp_F_Max_W
+        Temp_F_Min
+        Temp_F_Min_W
+        Pressure_psia_Min_W
+        JctHead
+    End Enum
+    ''' <summary>Used in TeeWye_Form.6.vb.</summary>
+    Public Enum pressureHeadUnits
+        pressureHeadUnitsHead
+        pressureHeadUnitsPressure
+    End Enum
+    ''' <summary>Used in DesignAlert.vb.</summary>
+    Public Enum pumpsumOutputParams_HeaderOnly
+        actual_head_oft
+        pressurerise
+        Flowrate_cfs
+        Flowrate_lbm_s
+        required_npsha_oft
+        slurry_friction_ft_oft
+        power_Btu_per_sec
+        fractioncritical
+        Pressure_psia_Inlet
+        pressure_head_oft_Inlet
+        Pressure_psia_Outlet
+        pressure_head_oft_Outlet
+        NPSHR_ft
+        DifferentialHead_ft
+    End Enum
+    ''' <summary>Used in SolveMod.7.vb.</summary>
+    Public Enum Solve
+        SolutionMethodEnum
+    End Enum
+    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    Public Enum SpecificHeatRatioEnum
+        InternalDatabase
+        UserSpecified
+    End Enum
+    ''' <summary>Used in SolveMod.12.vb.</summary>
+    Public Enum tankType
+        FiniteVolume
+        Infinite
+    End Enum
+    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    Public Enum transientDataIndexEnum
+        OpeningTransientIndex
+        ClosingTransientIndex
+    End Enum
+    ''' <summary>Used in DesignAlert.vb.</summary>
+    Public Enum valvesumOutputParams_HeaderOnly
+        pressuredrop
+        pressure_head_oft_Inlet
+        factor
+        KE
+        flowcurvatureindex
+        velocityratio
+        xsarea_oft
+        Flowrate_cfs
+        Flowrate_lbm_s
+        Pressure_psia_Inlet
+        Pressure_Gage_psia_Outlet
+        pressure_head_oft_Outlet
+        ReliefValveFlowrate_cfs
+        ReliefValveHead_ft
+        ReliefValvePressure_Inlet_psia
+        ReliefValvePressure_Inlet_psig
+        ReliefValvePressure_Outlet_psia
+        ReliefValvePressure_Outlet_psig
+        DifferentialHead_ft
+        DifferentialPressure
+    End Enum
+    ''' <summary>Used in SolveMod.80.vb.</summary>
+    Public Enum WrapHeadersEnum
+        WrapHeadersOneLine
+    End Enum
+End Module

@@ -1,0 +1,11 @@
+' Stands in for the enumerations that the program's code names as CostMgr.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Class CostMgr
+    ''' <summary>Used in Optimization_Mod.13.vb.</summary>
+    Public Enum CostDBType
+        CDBZeroList
+        CDBAddLossList
+    End Enum
+End Class

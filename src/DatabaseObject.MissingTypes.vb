@@ -1,0 +1,31 @@
+' Stands in for the enumerations that the program's code names as DatabaseObject.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Class DatabaseObject
+    ''' <summary>Used in PumpSuggestForm.3.vb.</summary>
+    Public Enum dbactivityEnum
+        dbactivityEngineering
+    End Enum
+    ''' <summary>Used in DBCustom_Mod.5.vb.</summary>
+    Public Enum dbdbfieldEnum
+        dbdbfieldFluidDensity
+        dbdbfieldColebrook
+        dbdbfieldRelativeRoughness
+    End Enum
+    ''' <summary>Used in DBManage_Material_Form.5.vb.</summary>
+    Public Enum dbstructureorigin
+        Custom
+        Size
+        Material
+    End Enum
+    ''' <summary>Used in DBCustom_Mod.5.vb.</summary>
+    Public Enum dbusagetypeEnum
+        dbusageEngineering
+    End Enum
+    ''' <summary>Used in DBCustom_Mod.5.vb.</summary>
+    Public Enum dbwriteprivilegeEnum
+        dbwriteprivilegeReadOnly
+        dbwriteprivilegeWrite
+    End Enum
+End Class

@@ -1,0 +1,717 @@
+' Stands in for the enumerations that the program's code names as GlobalDeclarations.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Module GlobalDeclarations
+    ''' <summary>Used in Scenario.vb.</summary>
+    Public Enum AccessTypeEnum
+        READ_ONLY_ACCESS
+    End Enum
+    ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
+    Public Enum AnalysisVariableTypes
+        PressureDrop2Length
+        FlowRate2Pressure
+        Length2PressureDrop
+        Pressure2FlowRate
+        PressureDrop2Length_VarPipe
+    End Enum
+    ''' <summary>Used in GraphData_Form.27.vb.</summary>
+    Public Enum animateEnum
+        animateNone
+        animateOutput
+        animateSolver
+    End Enum
+    ''' <summary>Used in ExcelExportManager.2.vb.</summary>
+    Public Enum AppEnum
+        fan
+    End Enum
+    ''' <summary>Used in Valve.vb.</summary>
+    Public Enum BaseAreaEnum
+        UserSpecifiedArea
+        UserSpecifiedDiameter
+        UpstreamPipeArea
+        DownstreamPipeArea
+        UpstreamRestrictedPipeArea
+        DownstreamRestrictedPipeArea
+    End Enum
+    ''' <summary>Used in Pump_Form.16.vb.</summary>
+    Public Enum basisenum
+        basisCurve
+    End Enum
+    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    Public Enum calpointEnum
+        CalPointwall
+    End Enum
+    ''' <summary>Used in LibraryBrowser_UC.4.vb.</summary>
+    Public Enum cfTypeEnum
+        cfPolynomial
+        cfPoints
+    End Enum
+    ''' <summary>Used in SOLVMOD2.2.vb.</summary>
+    Public Enum Components
+        comp_JunctionFlowKnown
+        comp_JunctionPump
+        comp_JunctionCV
+        comp_JunctionBranch
+    End Enum
+    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    Public Enum ControlValveControlType
+        FlowControl
+    End Enum
+    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    Public Enum ControlValveType
+        FCV
+    End Enum
+    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    Public Enum ConvTypeEnum
+        ConvTypeNone
+    End Enum
+    ''' <summary>Used in Scenario.19.vb.</summary>
+    Public Enum costEnergyCostSourceEnum
+        sngEnergyCostNone
+    End Enum
+    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    Public Enum CurveFitEnum
+        Polynomial1
+        Tabular1
+    End Enum
+    ''' <summary>Used in CurveFit_Form.29.vb, Valve.9.vb.</summary>
+    Public Enum CurveFitTypeEnum
+        CurveFitType_None
+        curvefitPolyUser
+        curvefitPolyFirstOrder
+        curvefitDatatable
+        CurveFitType_Polynomial
+        CurveFitType_Log
+    End Enum
+    ''' <summary>Used in SOLVMOD2.4.vb.</summary>
+    Public Enum DatabaseSource
+        AFT_Fluid_Library
+        Alliance_Fluid_Library
+    End Enum
+    ''' <summary>Used in SOLVMOD2.14.vb, SOLVMOD2.2.vb.</summary>
+    Public Enum DatabaseSourceEnum
+        AFT_SOLVER_Arrow
+        AFT_SOLVER_Data
+        AFT_SOLVER_Excel
+        DatabaseSourceProject
+        DatabaseSourceChempak
+        DatabaseSourceSteam
+        RefProp
+    End Enum
+    ''' <summary>Used in DBCustom_Mod.vb.</summary>
+    Public Enum dbInputDataType
+        dbAllJunctionLossCstmFitLoss
+        dbFittingLossAddCritLen
+        dbFittingLossAddCritDiamWays
+        dbFittingLossAddCritErgnClass
+        dbFittingLossAddCustom
+    End Enum
+    ''' <summary>Used in SolveMod.39.vb.</summary>
+    Public Enum dbTypeEnum
+        dbTypeEPANET
+        dbTypeFULLRULES
+    End Enum
+    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    Public Enum deltapressuretypeEnum
+        deltapressuretypeHead
+        deltapressuretypePressure
+    End Enum
+    ''' <summary>Used in SOLVMOD2.4.vb.</summary>
+    Public Enum DemoTypes
+        WaterHammerDemo
+    End Enum
+    ''' <summary>Used in Version.vb.</summary>
+    Public Enum DemoVersionTypes
+        Not_Demo
+    End Enum
+    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    Public Enum eJctType
+        jctPump
+    End Enum
+    ''' <summary>Used in Workspace_Mod.5.vb.</summary>
+    Public Enum enumModelStatus
+        Open
+        Closed
+    End Enum
+    ''' <summary>Used in Workspace_Mod.5.vb.</summary>
+    Public Enum enumNode_Special_Conditions
+        Not_Closed_Node
+        AtModelBoundary
+    End Enum
+    ''' <summary>Used in Pump.14.vb.</summary>
+    Public Enum eParameterUnitSettings
+        Pressure
+        DeltaPressure
+    End Enum
+    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    Public Enum eVariablePropType
+        Pipe
+        PipeSegment
+    End Enum
+    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    Public Enum eViscDataType
+        NSL
+    End Enum
+    ''' <summary>Used in SolveMod.85.VB.</summary>
+    Public Enum ExitType
+        Tabular
+    End Enum
+    ''' <summary>Used in Valve.9.vb.</summary>
+    Public Enum exitTypeEnum
+        ExitType_Atm
+    End Enum
+    ''' <summary>Used in AnalysisSetup/TransientData.vb.</summary>
+    Public Enum Finite_Difference_Method
+        Forward_Difference
+    End Enum
+    ''' <summary>Used in Scenario.19.vb.</summary>
+    Public Enum fldType
+        sngLiquid
+    End Enum
+    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    Public Enum FlowAreaTypeEnum
+        Diameter
+    End Enum
+    ''' <summary>Used in SOLVMOD2.14.vb.</summary>
+    Public Enum FlowDirectionEnum
+        FORWARD_FLOW
+        REVERSE_FLOW
+    End Enum
+    ''' <summary>Used in Branch_Form.6.vb.</summary>
+    Public Enum flowEnum
+        Flow
+    End Enum
+    ''' <summary>Used in SolveMod.78.vb.</summary>
+    Public Enum flowPosEnum
+        Outflow
+    End Enum
+    ''' <summary>Used in SolveMod.85.VB.</summary>
+    Public Enum FlowStateType
+        FlowOn
+        FlowOff
+    End Enum
+    ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
+    Public Enum FluidDatabaseEnum
+        RENVEVIA_DATABASE
+        CHEMPAK
+        SSL_CHEMPAK_DEFAULT
+        NIST_REFPROP
+        SSL_NIST_DEFAULT
+        CREST
+    End Enum
+    ''' <summary>Used in ComponentData.14.vb.</summary>
+    Public Enum FluidGammaSourceEnum
+        Library
+    End Enum
+    ''' <summary>Used in ComponentData.14.vb.</summary>
+    Public Enum FluidInterpolationTypeEnum
+        FilteredExhaustive
+    End Enum
+    ''' <summary>Used in ComponentData.14.vb.</summary>
+    Public Enum FluidLibrarySourceEnum
+        StandardChempak
+        Chempak
+        REFPROP
+        MultiREFPROP
+    End Enum
+    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    Public Enum FluidLiquidDBEnum
+        FluidDBAirWater
+    End Enum
+    ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
+    Public Enum FluidPropertiesEnum
+        FluidPropertiesConstant
+        FluidPropertiesVariable
+        FluidEnergyBalanceSingleFluid
+        FluidEnergyBalanceMultipleFluids
+    End Enum
+    ''' <summary>Used in ComponentData.14.vb.</summary>
+    Public Enum FluidTypeEnum
+        Arrow
+        BayerLiquor
+        Steam
+        ChemPlant
+        StandardChempak
+        NISTREFPROP
+        MultiREFPROP
+        UserSpecified
+    End Enum
+    ''' <summary>Used in FourQuadEntryInfo.vb.</summary>
+    Public Enum FourQuadRatedConditionType
+        BEP_Estimate
+        Design_Transformed_Trans_Flow
+    End Enum
+    ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
+    Public Enum GammaSourceEnum
+        GammaSourceUser
+    End Enum
+    ''' <summary>Used in ComponentData.14.vb.</summary>
+    Public Enum GravSourceEnum
+        gNewtonian
+    End Enum
+    ''' <summary>Used in GSCMgr_Form.3.vb.</summary>
+    Public Enum gscOperatorEnum
+        gscOperationEQ
+        gscOperationGE
+        gscOperationLE
+    End Enum
+    ''' <summary>Used in SOLVMOD2.13.vb.</summary>
+    Public Enum HeatRateFlowTypeEmum
+        VOLUME
+        MASS
+    End Enum
+    ''' <summary>Used in SOLVMOD2.13.vb.</summary>
+    Public Enum HRCurveFitTypeEnum
+        POLYNOMIAL_FIT
+        CANON_DATAFILE
+    End Enum
+    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    Public Enum HTResGroupEnum
+        hrgInternalConvection
+        hrgAmbientConvection
+    End Enum
+    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    Public Enum HTSolvedEnum
+        AllInput
+    End Enum
+    ''' <summary>Used in SolveMod.26.vb.</summary>
+    Public Enum HydPropEnum
+        ptJctClosed
+    End Enum
+    ''' <summary>Used in Workspace_Mod.3.vb.</summary>
+    Public Enum JctEnumeration
+        junctionPump
+        junctionValve
+        junctionHeatExchanger
+        junctionTank
+        junctionRegulator
+        junctionCheckValve
+    End Enum
+    ''' <summary>Used in DBCreate_Cost_Form.6.vb, DesignAlertMgr_Cls.vb, ExcelExportManager.8.vb, SOLVMOD2.14.vb ….</summary>
+    Public Enum jcttypeEnum
+        JctNone
+        JctTypeConventionalControlValve
+        JctTypeCentPump
+        FLOWJUNCTION
+        SEPARATOR
+        BRANCHJUNCTION
+        EXITJUNCTION
+        VALVETYPE
+        JctTankType
+        JctConnectionType
+        JctBoundedFlowType
+        JctBoundedPressureType
+        JctManifold
+        JctTwoPhase_OBSOLETE
+        JctOutlet
+        JctMFJ
+        JctValve
+        JctControlValve
+        JctCheckValve
+        JctAccumulator
+        JctJFTank
+        JctFixedVentArea
+        JctEquipment
+        JctTurbineTapZone
+        JctRegulator
+        JctOilAFE
+        JctHeatExchanger
+        JctSpray
+        JctPump
+        JctCalc
+        JctReference
+        JctSource
+        JctPCV
+        JctReliefValve
+        JctThreeWayValve
+        JctIgnore
+        JctFanDrum
+        JctFlowSplit
+        PumpJctType
+        ASOVJctType
+        GSOVJctType
+        RPRVJctType
+        SCJctType
+        SCRVJctType
+        HexJctType
+        TankJctType
+        jtypeValveRV
+    End Enum
+    ''' <summary>Used in Branch_Form.6.vb.</summary>
+    Public Enum junctionEventTabsEnum
+        jctFirstEvent
+        jctSecondEvent
+    End Enum
+    ''' <summary>Used in Valve.9.vb.</summary>
+    Public Enum JunctionLossTypeEnum
+        lossTypeEquivalentLength
+        lossTypeDarby3K
+        lossTypeFitting
+        lossTypeReducedPort
+        lossTypeLabyrinthAnnularPistonSeal
+        lossTypePistonRing
+        lossTypeCvKv
+        lossTypeKv
+        lossTypeCurveFit
+        lossTypePump
+    End Enum
+    ''' <summary>Used in SOLVMOD2.12.vb.</summary>
+    Public Enum JunctionSpecialConditionEnum
+        JCT_FREE
+    End Enum
+    ''' <summary>Used in SOLVMOD2.13.vb, TeeWye_Form.4.vb.</summary>
+    Public Enum JunctionType
+        Heat_Exchanger
+        jctTeeWye
+    End Enum
+    ''' <summary>Used in Valve_Form.20.vb.</summary>
+    Public Enum JunctLossTypeEnum
+        JLossTypeValveDiameter
+    End Enum
+    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    Public Enum layerDisplayEnum
+        LayerBoth
+    End Enum
+    ''' <summary>Used in SolveMod.85.VB.</summary>
+    Public Enum LossType
+        Tabular
+    End Enum
+    ''' <summary>Used in CheckValve.3.vb, HeatExchanger.5.vb, SolveMod.55.vb.</summary>
+    Public Enum LossTypeEnum
+        lossKvUnits
+        kOff
+        User
+    End Enum
+    ''' <summary>Used in Workspace_Mod.10.vb.</summary>
+    Public Enum ModelStatusConstants
+        Connection_Analysis_Failed
+        Control_Valve_Open_When_Closed
+        Closed_Valve
+        Relief_Valve_Open_When_Closed
+        Closed_Junction
+        Open_Junction
+        AreaClosed
+    End Enum
+    ''' <summary>Used in SolveMod.26.vb.</summary>
+    Public Enum MultiScenDisplayEnum
+        MS_CurrentScenarioOnly
+    End Enum
+    ''' <summary>Used in ComponentData.14.vb.</summary>
+    Public Enum nslODEenum
+        None
+        NSLDuffy
+        NSLBrecht
+        PowerLaw
+        Bingham
+        Wilson
+        Homogeneous
+        Wasp
+        HerschelBulkley
+        FCFSlurry
+        Heterogeneous
+    End Enum
+    ''' <summary>Used in SolveMod.85.VB.</summary>
+    Public Enum ObjectStatusType
+        IgnoreObject
+    End Enum
+    ''' <summary>Used in Optimization_Mod.3.vb.</summary>
+    Public Enum objJunctionType
+        jctFlowControlPump
+        jctFlowControlValve
+    End Enum
+    ''' <summary>Used in SOLVMOD2.14.vb.</summary>
+    Public Enum OpenLegTypeEnum
+        INACTIVE
+    End Enum
+    ''' <summary>Used in Optimization_Mod.3.vb.</summary>
+    Public Enum OptFlagEnum
+        optflagControlValveDesign
+    End Enum
+    ''' <summary>Used in Valve.vb.</summary>
+    Public Enum OptimizeEnum
+        RealDiameter
+    End Enum
+    ''' <summary>Used in Pump.5.vb.</summary>
+    Public Enum OptimizeFlagEnum
+        PrimSecOptRun
+    End Enum
+    ''' <summary>Used in Scenario.vb.</summary>
+    Public Enum OptimizeLevelEnum
+        Minimize_Annual_Cost
+        Find_best_Compromise
+    End Enum
+    ''' <summary>Used in SolveMod.55.vb.</summary>
+    Public Enum OptimizeStatus
+        Normal
+        ContinuousSizing
+        DiscreteSizing
+    End Enum
+    ''' <summary>Used in SolveMod.3.vb.</summary>
+    Public Enum OptPipeOutputIndexEnum
+        SizeIndex
+        MaxVelocity
+    End Enum
+    ''' <summary>Used in RENVEVIAJunctionImages.vb.</summary>
+    Public Enum Orientation
+        South
+        West
+        NorthWest
+        NorthEast
+        East
+        SouthWest
+        SouthEast
+    End Enum
+    ''' <summary>Used in Spray_Form.3.vb.</summary>
+    Public Enum ParamType
+        ParamTypeTime
+    End Enum
+    ''' <summary>Used in SOLVMOD2.31.vb.</summary>
+    Public Enum ParmIndexEnum
+        parmHEATRATE
+        parmTIME_FOR_RPT
+        parmPRESSURE
+    End Enum
+    ''' <summary>Used in RefProp.vb.</summary>
+    Public Enum PathTypes
+        RefpropFluidsPath
+    End Enum
+    ''' <summary>Used in Pump.5.vb.</summary>
+    Public Enum PeclConfigTypeEnum
+        CAVARAJAPAC
+    End Enum
+    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    Public Enum PressType
+        HeadLoss
+    End Enum
+    ''' <summary>Used in SolveMod.92.vb.</summary>
+    Public Enum PropertyOptionEnum
+        NoTemperatureBasedProp
+    End Enum
+    ''' <summary>Used in Valve.9.vb.</summary>
+    Public Enum PropGridPageEnum
+        Settings
+    End Enum
+    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    Public Enum pumpcontrolifexceedsEnum
+        pumpcontrolifalways
+        pumpcontrolifexceeds
+        pumpcontrolifbelow
+    End Enum
+    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    Public Enum PumpControlTypeEnum
+        PumpControlSpeed
+    End Enum
+    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    Public Enum PumpImpellerVariation
+        Ratio
+        Size
+    End Enum
+    ''' <summary>Used in Pump.21.vb, Pump.5.vb.</summary>
+    Public Enum PumpPressureTypeEnum
+        Pressure
+        Head
+        MOTORPUMP
+    End Enum
+    ''' <summary>Used in Pump.21.vb.</summary>
+    Public Enum PumpRange
+        WaterOperation_IntegratesHO
+    End Enum
+    ''' <summary>Used in Workspace_Mod.10.vb.</summary>
+    Public Enum ReliefValveStateConstants
+        Closed
+    End Enum
+    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    Public Enum RestrainEnum
+        RestMidClamped
+    End Enum
+    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    Public Enum ReturnAreaOptionEnum
+        UpPipe
+        DnPipe
+        UserConstantArea
+        NoReturn
+    End Enum
+    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    Public Enum roughtypeEnum
+        roughtypeEqLen
+    End Enum
+    ''' <summary>Used in SolveMod.30.vb.</summary>
+    Public Enum scPipeSysStatEnum
+        scUserClosed
+        scUserOpened
+        scJunctionClosed
+        scPIPEBreached
+        scFailedClosed
+        scFailedOpen
+        scCrackedOpen
+        scIndent
+        scDeadendRelief
+        scDecoupled
+    End Enum
+    ''' <summary>Used in Valve.9.vb.</summary>
+    Public Enum sizeReportEnum
+        SizeOnly
+        ReportOnly
+        ReportAndSize
+    End Enum
+    ''' <summary>Used in Workspace_Form.6.vb.</summary>
+    Public Enum SnapToGridEnum
+        SnapToGridOff
+    End Enum
+    ''' <summary>Used in Pump.18.vb.</summary>
+    Public Enum SolutionStatusEnum
+        complete
+        incomplete
+    End Enum
+    ''' <summary>Used in Pump.21.vb.</summary>
+    Public Enum SolveModeEnum
+        Forward
+    End Enum
+    ''' <summary>Used in SolveMod.26.vb.</summary>
+    Public Enum SpecConditionEnum
+        spc_Closed
+        spc_ClosedByController
+    End Enum
+    ''' <summary>Used in Valve.vb.</summary>
+    Public Enum SpecialConditionEnum
+        ValveNone
+        ValveClosed
+    End Enum
+    ''' <summary>Used in SolveMod.85.VB.</summary>
+    Public Enum SpecialConditionType
+        SprayNozzleEESFlowRate
+    End Enum
+    ''' <summary>Used in SOLVMOD2.13.vb.</summary>
+    Public Enum SpecialJctType
+        SJ_BAD_FLAG
+    End Enum
+    ''' <summary>Used in Valve.9.vb.</summary>
+    Public Enum specialJunctionConditionEnum
+        specialJunctionCondition_None
+        specialJunctionCondition_Closed
+    End Enum
+    ''' <summary>Used in Workspace_Mod.10.vb.</summary>
+    Public Enum SprayFlowConstants
+        Spray
+    End Enum
+    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    Public Enum SystemFittingLossPressureTypeEnum
+        JunctionStaticPressure
+    End Enum
+    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    Public Enum SystemInitialFlowTypeEnum
+        [Static]
+        Stagnation
+        Velocity
+    End Enum
+    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    Public Enum TDependentPercentEnum
+        Percent_Values
+    End Enum
+    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    Public Enum thermaleffectypeEnum
+        thermaleffectypeAdiabatic
+        thermaleffectypePolytropic
+        thermaleffectypeEfficiencyData
+    End Enum
+    ''' <summary>Used in SolveMod.92.vb.</summary>
+    Public Enum TOrPOptions
+        NoPropertyChange
+    End Enum
+    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    Public Enum transeventcontcomparisonEnum
+        transeventCompEquals
+    End Enum
+    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    Public Enum transeventparametersEnum
+        testransparamRelativeAlarmState
+        testransparamAbsAlarmState
+        testransparamMultiCondition
+    End Enum
+    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    Public Enum TransientRepeatType
+        Repeat_No
+    End Enum
+    ''' <summary>Used in Valve.vb.</summary>
+    Public Enum transSpecialEnum
+        NoTransientCondition
+        IgnoreTransient
+    End Enum
+    ''' <summary>Used in Branch_Form.6.vb.</summary>
+    Public Enum TriStateConstants
+        TriTrue
+        TriFalse
+    End Enum
+    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    Public Enum TSpecialConditionEnum
+        NoSpecialCondition
+        IgnoreTransient
+    End Enum
+    ''' <summary>Used in SOLVMOD2.12.vb.</summary>
+    Public Enum TypeOfJctEnum
+        ePump
+        eControlValve
+        eNormalJct
+        eElevationChange
+        eSpray
+        eTank
+        ePressureControl
+    End Enum
+    ''' <summary>Used in Pump_Form.16.vb.</summary>
+    Public Enum types
+        ASCompressor
+        ASPump
+    End Enum
+    ''' <summary>Used in Pipe_Cls.3.vb.</summary>
+    Public Enum unitsTypesEnum
+        unitsCostMult
+    End Enum
+    ''' <summary>Used in ReliefValve.vb.</summary>
+    Public Enum UnitType
+        MassFlow
+        UserVolumeFlow
+        StdVolume_Flow
+        GagePressure
+        Pressure
+        PressureDrop
+    End Enum
+    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    Public Enum unityEnum
+        UnitCost
+        UnitYears
+    End Enum
+    ''' <summary>Used in Pump_Form.17.vb.</summary>
+    Public Enum UserPressureType
+        BarHead
+        BarSurface
+    End Enum
+    ''' <summary>Used in ReliefValve.vb.</summary>
+    Public Enum ValveFlowType
+        MassFlow
+        VolumetricFlow
+        StdVolFlow
+    End Enum
+    ''' <summary>Used in ReliefValve.vb.</summary>
+    Public Enum ValvePressureType
+        StaticPressure
+    End Enum
+    ''' <summary>Used in Workspace_Mod.10.vb.</summary>
+    Public Enum ValveStateConstants
+        ValveClosed
+    End Enum
+    ''' <summary>Used in ComponentData.14.vb.</summary>
+    Public Enum ViscosityConstantEnum
+        KB
+        CorrFact
+        KHB
+        nHB
+        MuP
+        Tau0
+        syHB
+    End Enum
+    ''' <summary>Used in Scenario.19.vb.</summary>
+    Public Enum vproperty
+        sngVariableProperty
+    End Enum
+End Module

@@ -1,0 +1,196 @@
+' Stands in for the enumerations that the program's code names as JunctionCommon.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Class JunctionCommon
+    ''' <summary>Used in Pump_Form.7.vb.</summary>
+    Public Enum CopyToEnum
+        CopyFullData
+    End Enum
+    ''' <summary>Used in TeeWye_Form.4.vb.</summary>
+    Public Enum CopyTypeEnum
+        Hydraulic
+    End Enum
+    ''' <summary>Used in TeeWye_Form.5.vb.</summary>
+    Public Enum DesignFlagEnum
+        DoNotSpecify
+        SolveFlow
+        Solve3Way
+    End Enum
+    ''' <summary>Used in ControlValve.3.vb.</summary>
+    Public Enum FailureActionInletEnum
+        failureNoLeakage
+        failureAllowLeakage
+    End Enum
+    ''' <summary>Used in ControlValve.3.vb.</summary>
+    Public Enum FailureActionOutletEnum
+        failureAllowLeakage
+        failureNoLeakage
+    End Enum
+    ''' <summary>Used in SolveMod.16.vb.</summary>
+    Public Enum jcJunctionKind
+        jcPump
+        jcCheckValve
+        jcReliefValve
+        jcControlValve
+        jcValve
+    End Enum
+    ''' <summary>Used in SolveMod.16.vb.</summary>
+    Public Enum jcSummaryEnum
+        sumPercentOpen
+    End Enum
+    ''' <summary>Used in SolveMod.29.vb.</summary>
+    Public Enum JctOutputParams
+        EtaDiff
+        Pdiff
+        svDiff
+        Tdiff
+        a_vDiff
+        Sigma_diff
+        VF_Diff
+    End Enum
+    ''' <summary>Used in SolveMod.29.vb, SolveMod.62.vb.</summary>
+    Public Enum jcttypeEnum
+        jctSpray
+        jctRVent
+        jctCtrlVlv
+        jctSpecPt
+        jcttypeClosedValve
+        jcttypeControlValve
+        jcttypeReliefValve
+        jcttypeFlowPressureKnown
+        jcttypePump
+    End Enum
+    ''' <summary>Used in SolveMod.38.vb.</summary>
+    Public Enum JctTypeKey
+        PumpJct
+    End Enum
+    ''' <summary>Used in SolveMod.29.vb.</summary>
+    Public Enum jctTYTypes
+        tytypTeeStraight
+        tytypTeeStraightRounded
+        tytypTeeAreaChange
+        tytypWye
+    End Enum
+    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    Public Enum JncParamPos
+        HT_TYPE_OF_LOSS
+        HT_USER_LOSS
+        HT_FLOW_TYPE_OR_PRESS_LOSS
+        HT_CURVE_FIT_TYPE
+        HT_TYPE_OF_HEAT_EXCH
+        HT_HEAT_TRANS_RATE
+        HT_AMB_TEMP
+        HT_FLOW_RATE
+        HT_SPECIFIC_HEAT
+        HT_INLET_TEMP
+        HT_SURFACE_AREA
+        HT_GEOM_CONVECT_FACTOR
+        HT_SAFETY_FACTOR
+        HT_UPSTREAM_AREA
+        HT_OPTIMIZATION_FLAG_RUN
+        HT_SOLUTION_METHOD
+        HT_HEAT_LOSS
+        HT_CHANNEL_PRESENCE
+        HT_CHANNEL_AREA
+        HT_CHANNEL_SURF_AREA
+        HT_CONVECT_COEFF
+        HT_RESISTANCE
+        HT_HYDRAULIC_DIAMETER
+        HT_SPECIFIC_POWER
+        HT_SCALE_FACTOR
+        HT_AUX_HEAT_EXCHNAGER_HEAT_SINK_TEMP_INDEX
+        HT_BASE_TEST_CASE_INDEX_IF_THERE
+        HT_INITIAL_ATMOS_PRES_CHANGE
+        HT_INITIAL_ATMOS_PRES
+        HT_BASE_ATMOS_PRES_INDEX
+        HT_REFERENCE_DENSITY
+        HT_ATMOS_HEATTRANS_VARY
+        HT_CONVECT_COEFF_VARY
+        HT_PERCENT_VALUES
+        HT_SPECIAL_CONDITION
+        HT_REPEAT_TRANS
+        HT_ABSOLUTE_TIME_FLAG
+        HT_ABS_VALUE_OF_EVENT1
+        HT_TIME_DEP_VOLUMES
+        HT_OVERALL_U_MODE
+        HT_METAL_CONDUCTIVITY
+        HT_METAL_THICKNESS
+        HT_CONVECT_COEFF_REF_FLOW
+        HT_REF_MASS_FLOW
+        HT_REF_DYNAMIC_VISC
+        HT_NUSSELT_NO_REYNOLD_RATIO
+        HT_PRIM_SIDE_CONVECTION_COEFF
+    End Enum
+    ''' <summary>Used in SOLVMOD2.10.vb.</summary>
+    Public Enum JunctionEnumConstants
+        JctCompressor
+        JctControlValve
+        JctExpansionJoint
+    End Enum
+    ''' <summary>Used in SolveMod.16.vb.</summary>
+    Public Enum JunctionModelStatus
+        jcClosing
+        jcClosed
+        jcReheating
+        jcShuttingDown
+        jcStarting
+        jcOpening
+        jcFullyOpen
+    End Enum
+    ''' <summary>Used in SOLVMOD2.3.vb, SolveMod.39.vb.</summary>
+    Public Enum JunctionType
+        GeneralClosure
+        VT
+        JP
+        BB
+    End Enum
+    ''' <summary>Used in ControlValve.3.vb.</summary>
+    Public Enum ModelStatusEnum
+        modelStatusUndefined
+        modelStatusTransientOnly
+        modelStatusSteadyTransient
+        modelStatusTransientRestart
+        modelStatusSteadyOnly
+        modelStatusSteadyRestart
+        modelStatusSteadyAddedToTransient
+        modelStatusInitialConditions
+    End Enum
+    ''' <summary>Used in Pump.5.vb.</summary>
+    Public Enum PumpSpecialEnum
+        NoData
+        Off
+        OffWithFlowThru
+    End Enum
+    ''' <summary>Used in SolveMod.29.vb.</summary>
+    Public Enum RelValveTypes
+        SewerMan
+    End Enum
+    ''' <summary>Used in ControlValve.3.vb, SolveMod.62.vb.</summary>
+    Public Enum SpecialConditionEnum
+        isClosed
+        isOpen
+        isFixed
+        specialconOTempClosedValve
+    End Enum
+    ''' <summary>Used in SolveMod.6.vb.</summary>
+    Public Enum specialConditionPipeSolverEnum
+        SCSNone
+        SCSVClosedByTransient
+    End Enum
+    ''' <summary>Used in SOLVMOD2.10.vb.</summary>
+    Public Enum SpecialSolverConditions
+        SC_None
+    End Enum
+    ''' <summary>Used in SOLVMOD2.19.vb.</summary>
+    Public Enum ValveTypes
+        VALVE_
+        CHECK_VALVE_
+        RELIEF_VALVE_
+        CONTROL_VALVE_
+    End Enum
+    ''' <summary>Used in DBCustom_Mod.8.vb.</summary>
+    Public Enum whatCopyEnum
+        none
+    End Enum
+End Class

@@ -1,0 +1,30 @@
+' Stands in for the enumerations that the program's code names as Pipe_Cls.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Class Pipe_Cls
+    ''' <summary>Used in SolveMod.33.vb.</summary>
+    Public Enum FillingDrainingState
+        initialState_completelyLiquid
+        initialState_Gasfull
+        initialState_containsDrainingInterface
+        initialState_containsFillingInterface
+    End Enum
+    ''' <summary>Used in SolveMod.27.vb.</summary>
+    Public Enum PipeGeometryEnum
+        PG_CoiledPipe
+    End Enum
+    ''' <summary>Used in SolveMod.27.vb.</summary>
+    Public Enum RoughnessTypeEnum
+        Colebrook_relative_roughness
+        Laminar
+        Hazen
+        Isothermal
+        UserSpecified
+        Smooth
+    End Enum
+    ''' <summary>Used in SolveMod.89.vb.</summary>
+    Public Enum solutionStatusEnum
+        allNodesComputed
+    End Enum
+End Class

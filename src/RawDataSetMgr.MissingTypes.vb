@@ -1,0 +1,10 @@
+' Stands in for the enumerations that the program's code names as RawDataSetMgr.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Class RawDataSetMgr
+    ''' <summary>Used in Valve.8.vb.</summary>
+    Public Enum ObjectType
+        ValveAndSplitter
+    End Enum
+End Class

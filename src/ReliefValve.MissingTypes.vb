@@ -1,0 +1,14 @@
+' Stands in for the enumerations that the program's code names as ReliefValve.<Enum>.<Member> but that
+' were declared nowhere. Each holds only the members the code uses; unless a comment says
+' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
+' member first.
+Partial Class ReliefValve
+    ''' <summary>Used in SolveMod.6.vb.</summary>
+    Public Enum rvtypeEnum
+        RV_OPEN_Renamed
+    End Enum
+    ''' <summary>Used in SOLVMOD2.35.vb.</summary>
+    Public Enum ValveTypeEnum
+        Control_Valve
+    End Enum
+End Class
