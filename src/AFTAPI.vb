@@ -82,9 +82,9 @@ Partial Module AFTAPI
             AFTControlServiceHost.Description.Behaviors.Add(mdesc)
 
             'Check whether the current user is an administrator
-            Dim securityIdentifier As Object = Security.Principal.WindowsIdentity.GetCurrent()
+            Dim securityIdentifier As Object = System.Security.Principal.WindowsIdentity.GetCurrent()
             Dim securityPrincipal As Object = New System.Security.Principal.WindowsPrincipal(securityIdentifier)
-            Dim isElevated As Boolean = securityPrincipal.IsInRole(Security.Principal.WindowsBuiltInRole.Administrator)
+            Dim isElevated As Boolean = securityPrincipal.IsInRole(System.Security.Principal.WindowsBuiltInRole.Administrator)
 
             'If the user is not an administrator, show a message.
             If isElevated Then 'If this user is an administrator

@@ -74,7 +74,7 @@ Partial Friend Class AS_EnvironmentalProperties_GasUC
     End Function
 
     Friend Sub TransferEnvironmentalProperties()
-        With EnvironmentalPropData.SystemPropData
+        With EnvironmentalPropData.SystemProps
 
             If Not String.IsNullOrEmpty(TXT_AtmosphericPressure.Text) Then
                 .AmbientPressure = CSingle(TXT_AtmosphericPressure.Text, False, False)
@@ -191,7 +191,7 @@ Partial Friend Class AS_EnvironmentalProperties_GasUC
         Dim dummy1 As Boolean
 
         LoadFlag = True
-        With EnvironmentalPropData.SystemPropData
+        With EnvironmentalPropData.SystemProps
             'Atmospheric pressure
             dummy1 = Change_ComboBox_ListIndex(CMB_AtmosphericPressureUnits, .AmbientPressureUnits.Trim, False, False, False)
             ' Atmospheric pressure text is filled only when its stored unit can be selected.

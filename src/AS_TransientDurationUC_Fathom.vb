@@ -133,7 +133,7 @@ Friend Class AS_TransientDurationUC_Fathom
         CommonControls.SetFonts(Me)
 
         Cancelled = False
-        TempTransientControl = DurationData.TransientControl
+        TempTransientControl = DurationData.bhk
 
         SetFormStyles(Me)
         LoadParameters()
@@ -166,7 +166,7 @@ Friend Class AS_TransientDurationUC_Fathom
 
         Dim OK As Boolean
 
-        With DurationData.TransientControl
+        With DurationData.bhk
 
             TXT_StartTime.Text = CommonStrings.ToSTR(.StartTime)
             ' A stop time not after the start time is shown blank. This pairs with the StartTime -
@@ -224,7 +224,7 @@ Friend Class AS_TransientDurationUC_Fathom
 
     Private Sub Transfer_TransientControl()
 
-        With DurationData.TransientControl
+        With DurationData.bhk
             ' In solution-progress usage the time and output values in DurationData are left as
             ' they were.
             If mvarFormUsageType = formusageEnum.formusageNormal Then

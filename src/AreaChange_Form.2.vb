@@ -138,7 +138,7 @@ Partial Friend Class AreaChange_Form
         End Get
     End Property
 
-    Public ReadOnly Property cFormJCTObj() As JunctionCommon
+    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iCommonJunctionForm.cFormJCTObj
         Get
             cFormJCTObj = FormJctObj
         End Get
@@ -293,7 +293,7 @@ Partial Friend Class AreaChange_Form
         End Get
     End Property
 
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get
@@ -518,7 +518,7 @@ Err_Handler:
 
         GoTo cleanup
 ErrHand:
-        HandleTheErrorBriefly("AreaChange CMB_BaseAreaType_SelectedIndexChan")
+        HandleTheError("AreaChange CMB_BaseAreaType_SelectedIndexChan")
 cleanup:
     End Sub
 

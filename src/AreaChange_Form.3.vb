@@ -58,7 +58,7 @@ PROC_ERR:
 PROC_EXIT:
         Exit Sub
 PROC_ERR:
-        ShowError()
+        ShowErrorMessage()
         Resume PROC_EXIT
     End Sub
 

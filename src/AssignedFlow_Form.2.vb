@@ -178,7 +178,7 @@ Partial Friend Class AssignedFlow_Form
     ''' The junction object is exposed only through the transient interface, not through
     ''' iCommonJunctionForm.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -347,7 +347,7 @@ Partial Friend Class AssignedFlow_Form
     ''' the junction form interface. A caller holding only one interface sees only one of the two
     ''' labels.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

@@ -160,7 +160,7 @@ Partial Class AssignedPressure_Form
     ''' This is read-only, so shared code can act on this form's junction object but cannot replace
     ''' it. It belongs to the transient interface, unlike most members here.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -336,7 +336,7 @@ Partial Class AssignedPressure_Form
     ''' This member satisfies the transient interface, while the downstream label on the next
     ''' property satisfies the common one. Both return Nothing on this form.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return Nothing
         End Get

@@ -62,7 +62,7 @@ Friend Class BatchManager_Form
                 With ComponentData.ScenarioMgr
                     ScenarioCount = .NumberOfSelectedScenarios
                     For i = 1 To ScenarioCount
-                        LST_Files.RENVEVIAListAdd(.Scenario(.SelectedScenario(i)).FullPath)
+                        LST_Files.RENVEVIAListAdd(.Scenario(.SelectedScenarios(i)).FullPath)
                     Next
                 End With
                 LST_Files.BindEnd()
@@ -613,7 +613,7 @@ Friend Class BatchManager_Form
                 LST_Files.BindStart()
                 With ComponentData.ScenarioMgr
                     For i = 1 To .NumScenarios
-                        ScenIndex = .SelectedScenario(i)
+                        ScenIndex = .SelectedScenarios(i)
                         If .Scenario(ScenIndex).IncludeInBatchFile Then
                             LST_Files.RENVEVIAListAdd(.Scenario(ScenIndex).FullPath)
                         End If

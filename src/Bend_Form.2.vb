@@ -151,7 +151,7 @@ Partial Friend Class Bend_Form
         End Get
     End Property
 
-    Public ReadOnly Property cFormJCTObj() As JunctionCommon
+    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -310,7 +310,7 @@ Partial Friend Class Bend_Form
     ''' Not part of iCommonJunctionForm. The optimization interface reaches the same label through
     ''' the private property below, which can also replace it.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

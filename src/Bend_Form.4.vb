@@ -387,7 +387,7 @@ Partial Class Bend_Form
 				JctConstraints.LoadConstraintList(LST_Constraints, FormJctObj.JctType)
 				'make sure the selected ones are selected
 				For Row = 1 To .NumConstraints
-					ControlIndex = Find_ListBox_ListIndex(LST_Constraints, .Constraint(Row), False, False)
+					ControlIndex = Find_ListBox_ListIndex(LST_Constraints, .ConstraintName(Row), False, False)
 					If ControlIndex >= 0 Then
 						LST_Constraints.SetItemChecked(ControlIndex, True)
 					End If

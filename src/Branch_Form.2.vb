@@ -131,7 +131,7 @@ Partial Friend Class Branch_Form
     ''' This returns the form's junction object itself, not a copy made here. Edits through this
     ''' member change FormJctObj.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -295,7 +295,7 @@ Partial Friend Class Branch_Form
     ''' the common interface. Moving either one to the other interface changes which contract
     ''' requires it.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Windows.Forms.Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Windows.Forms.Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return New Label()
         End Get

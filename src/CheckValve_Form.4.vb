@@ -250,7 +250,7 @@ Partial Friend Class CheckValve_Form
     ''' The field is declared WithEvents, so assigning a new label moves this form's event handlers
     ''' to it and unhooks them from the old one.
     ''' </summary>
-    Public Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
+    Public Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get
@@ -311,7 +311,7 @@ Partial Friend Class CheckValve_Form
             Return BTN_UpdateGraph
         End Get
     End Property
-    Public ReadOnly Property cFormJctObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

@@ -137,7 +137,7 @@ Partial Friend Class ControlValve_Form
     ''' This member belongs to the transient interface, although it sits among the general junction
     ''' members. It hands out the form's own junction object, not a copy made by this getter.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -306,7 +306,7 @@ Partial Friend Class ControlValve_Form
     ''' The upstream label is exposed through the transient interface, while the downstream label
     ''' below is exposed through iCommonJunctionForm.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

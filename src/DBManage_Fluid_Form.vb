@@ -1220,7 +1220,7 @@ Partial Friend Class DBManage_Fluid_Form
                         If .RawDataSet.NumDataPoints = 0 Then
                             LST_Properties.RENVEVIAListAdd("Not defined", -1)
                         Else
-                            column = .InterpolatedColumn(Fluid_Mod.FluidPropertyCalcTypeEnum.fluidPropertySpecificHeat)
+                            column = .InterpolatedColumn(GlobalDeclarations.fluidPropertyTypeEnum.fluidPropertySpecificHeat)
                             DataString = .RawDataSet.DataList(column, True, sepTypeEnum.sepTypeTab, True, False, False)
                             If Not DataString Is Nothing Then
                                 LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
@@ -1345,7 +1345,7 @@ Partial Friend Class DBManage_Fluid_Form
                         If .RawDataSet.NumDataPoints = 0 Then
                             LST_Properties.RENVEVIAListAdd("Not defined", -1)
                         Else
-                            column = .InterpolatedColumn(Fluid_Mod.FluidPropertyCalcTypeEnum.fluidPropertyVaporPressure)
+                            column = .InterpolatedColumn(GlobalDeclarations.fluidPropertyTypeEnum.fluidPropertyVaporPressure)
                             DataString = .RawDataSet.DataList(column, True, sepTypeEnum.sepTypeTab, True, False, False)
                             If Not DataString Is Nothing Then
                                 LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)

@@ -155,7 +155,7 @@ Friend Class Deadend_Form
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
     End Property
-    Public ReadOnly Property cFormJCTObj As JunctionCommon
+    Public ReadOnly Property cFormJCTObj As JunctionCommon Implements iCommonJunctionForm.cFormJCTObj
         Get
             cFormJCTObj = FormJctObj
         End Get
@@ -280,7 +280,7 @@ Friend Class Deadend_Form
             cTXT_BaseArea = New TextBox
         End Get
     End Property
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             cLBL_ConnectedPipe_Upstream = LBL_ConnectedPipe_Upstream
         End Get

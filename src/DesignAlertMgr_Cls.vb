@@ -895,7 +895,7 @@ Friend Class DesignAlertMgr_Cls
                 If DAIndex > 0 Then
                     ' Pump sets link only to pump junctions. A pump set ID on any other junction
                     ' type stays on that junction but is not linked.
-                    If DesignAlertMgr.DesignAlertSet(DAIndex).DASetObjType = objtypesEnum.objtypePumpSummary And JctObj(ObjCount).JctType = ComponentData.JctTypeEnum.PumpJctType Then
+                    If DesignAlertMgr.DesignAlertSet(DAIndex).DASetObjType = objtypesEnum.objtypePumpSummary And JctObj(ObjCount).JctType = GlobalDeclarations.JctTypeEnum.PumpJctType Then
                         DesignAlertMgr.AddObjectIndexToDASet(ObjCount, DAIndex)
                     End If
                 Else 'RARELY: this code is employed only when an object is tagged with a Design Alert that no longer exists.
@@ -919,7 +919,7 @@ Friend Class DesignAlertMgr_Cls
                 DAIndex = DesignAlertMgr.GetDAIndexFromSetID(JctObj(ObjCount).DesignAlertSetID(ObjCount2))
                 If DAIndex > 0 Then
                     ' Valve sets link to any of the five listed junction types and to no other.
-                    If DesignAlertMgr.DesignAlertSet(DAIndex).DASetObjType = objtypesEnum.objtypeValveSummary And (JctObj(ObjCount).JctType = ComponentData.JctTypeEnum.ASOVJctType Or JctObj(ObjCount).JctType = ComponentData.JctTypeEnum.GSOVJctType Or JctObj(ObjCount).JctType = ComponentData.JctTypeEnum.RPRVJctType Or JctObj(ObjCount).JctType = ComponentData.JctTypeEnum.SCJctType Or JctObj(ObjCount).JctType = ComponentData.JctTypeEnum.SCRVJctType) Then
+                    If DesignAlertMgr.DesignAlertSet(DAIndex).DASetObjType = objtypesEnum.objtypeValveSummary And (JctObj(ObjCount).JctType = GlobalDeclarations.JctTypeEnum.ASOVJctType Or JctObj(ObjCount).JctType = GlobalDeclarations.JctTypeEnum.GSOVJctType Or JctObj(ObjCount).JctType = GlobalDeclarations.JctTypeEnum.RPRVJctType Or JctObj(ObjCount).JctType = GlobalDeclarations.JctTypeEnum.SCJctType Or JctObj(ObjCount).JctType = GlobalDeclarations.JctTypeEnum.SCRVJctType) Then
                         DesignAlertMgr.AddObjectIndexToDASet(ObjCount, DAIndex)
                     End If
                 Else 'RARELY: this code is employed only when an object is tagged with a Design Alert that no longer exists.
@@ -943,7 +943,7 @@ Friend Class DesignAlertMgr_Cls
                 DAIndex = DesignAlertMgr.GetDAIndexFromSetID(JctObj(ObjCount).DesignAlertSetID(ObjCount2))
                 If DAIndex > 0 Then
                     ' Heat exchanger sets link only to HexJctType junctions.
-                    If DesignAlertMgr.DesignAlertSet(DAIndex).DASetObjType = objtypesEnum.objtypeHexSummary And JctObj(ObjCount).JctType = ComponentData.JctTypeEnum.HexJctType Then
+                    If DesignAlertMgr.DesignAlertSet(DAIndex).DASetObjType = objtypesEnum.objtypeHexSummary And JctObj(ObjCount).JctType = GlobalDeclarations.JctTypeEnum.HexJctType Then
                         DesignAlertMgr.AddObjectIndexToDASet(ObjCount, DAIndex)
                     End If
                 Else 'RARELY: this code is employed only when an object is tagged with a Design Alert that no longer exists.
@@ -967,7 +967,7 @@ Friend Class DesignAlertMgr_Cls
                 DAIndex = DesignAlertMgr.GetDAIndexFromSetID(JctObj(ObjCount).DesignAlertSetID(ObjCount2))
                 If DAIndex > 0 Then
                     ' Tank sets link only to TankJctType junctions.
-                    If DesignAlertMgr.DesignAlertSet(DAIndex).DASetObjType = objtypesEnum.objtypeTankSummary And JctObj(ObjCount).JctType = ComponentData.JctTypeEnum.TankJctType Then
+                    If DesignAlertMgr.DesignAlertSet(DAIndex).DASetObjType = objtypesEnum.objtypeTankSummary And JctObj(ObjCount).JctType = GlobalDeclarations.JctTypeEnum.TankJctType Then
                         DesignAlertMgr.AddObjectIndexToDASet(ObjCount, DAIndex)
                     End If
                 Else 'RARELY: this code is employed only when an object is tagged with a Design Alert that no longer exists.

@@ -352,7 +352,7 @@ Partial Module Dialog_Mod
         For addlosscat = FittingLossItem.addlossCatEnum.addlossCatElbow To FittingLossItem.addlossCatEnum.addlossCatMax
             ' Each line is the category's text followed by " = " and its favorites string.
             writeString = AddLossMgr.GetAddLossCatText(addlosscat, 0)
-            writeString = writeString & " = " & (AddLossMgr.Item(addlosscat).BuildFavoriteString)
+            writeString = writeString & " = " & (AddLossMgr.AddLossCategory(addlosscat).BuildFavoriteString)
             StreamWriter.WriteLine(writeString)
         Next
     End Sub

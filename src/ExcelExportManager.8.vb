@@ -158,7 +158,7 @@ Partial Friend Class ExcelExportManager
 
                             Case ComponentData.objtypesEnum.objtypeValveTransient
 
-                                If CType(JctObj(VariableIndex), JunctionCommon).JctType = ComponentData.JctTypeEnum.jtypeValveRV Then
+                                If CType(JctObj(VariableIndex), JunctionCommon).JctType = GlobalDeclarations.JctTypeEnum.jtypeValveRV Then
 
                                     ' Only jtypeValveRV gets a pipe suffix. A negative tag means
                                     ' the reverse direction and uses pipe number slot 3, while the
@@ -307,7 +307,7 @@ Partial Friend Class ExcelExportManager
                                 Case Else
                                     TextCommentCell = CType(JctObj(VariableIndex), JunctionCommon).NumberAndName(True, 1, False)
 
-                                    If .SourceObjectType = ComponentData.objtypesEnum.objtypeValveTransient And CType(JctObj(VariableIndex), JunctionCommon).JctType = ComponentData.JctTypeEnum.jtypeValveRV Then
+                                    If .SourceObjectType = ComponentData.objtypesEnum.objtypeValveTransient And CType(JctObj(VariableIndex), JunctionCommon).JctType = GlobalDeclarations.JctTypeEnum.jtypeValveRV Then
 
                                         ' This uses the same suffix rule as the row labels, so a
                                         ' cell comment names the same valve direction as its row

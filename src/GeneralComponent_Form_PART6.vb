@@ -379,7 +379,7 @@ Partial Class GeneralComponent_Form
         End Get
     End Property
 
-    ReadOnly Property cLBL_ConnectedPipe_Upstream As Label
+    ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get
@@ -456,7 +456,7 @@ Partial Class GeneralComponent_Form
         End Get
     End Property
 
-    ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
+    ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

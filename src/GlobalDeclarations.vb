@@ -2439,6 +2439,49 @@ Friend Module GlobalDeclarations
         HexEnthalpyStagRise = 11
         HexHeatInVariable = 12
         HexLast = 12
+        ' Second names used in HeatExchanger_Form.10.vb (hxNone is the Case for the heat-flow-in
+        ' type 0, and the type list runs from 0 to hxVariableTemperature) and in HeatExchanger.6.vb
+        ' (heat rate, heat-rate table, controlled temperatures, temperature and enthalpy rise, and
+        ' seven types that take secondary flow rate and inlet temperature: the exchanger types 1-6
+        ' and 9; which name goes with which of those seven is a guess).
+        hxNone = HexHeatInConstant
+        hxVariableTemperature = HexHeatInVariable
+        hxHeatRate = HexHeatInConstant
+        hxRawDataHeatRate = HexHeatInVariable
+        hxTempSet = HexControlledDischargeTempStatic
+        hxInputHeatToOutlet = HexControlledDischargeTempStag
+        hxTRSet = HexTemperatureStagRise
+        hxESet = HexEnthalpyStagRise
+        hxOutletCooledByCooler = HexParallelFlow
+        hxAllDesign = HexCounterFlow
+        hxAdiabaticPlug = HexCrossFlowBothUnmixed
+        hxAdiabaticPipeSection = HexCrossFlowSystemMixed
+        hxRawDataDPDPIntoPipe = HexCrossFlowSecondaryMixed
+        hxRawDataDPDPIntoTank = HexShellOnePassTubeTwoPass
+        hxLimitedTempSet2OutletCooledByCooler = HexShellTwoPassTubeFourPass
+        ' Names of exchanger kinds that none of the program's type lists offers (shell-and-tube pass
+        ' counts, jacket, coil, plate, and numbered design cases) and the summary input code.
+        ' They take numbers after HexLast, so no stored type matches them and the Case arms that
+        ' name them act only through the listed types beside them.
+        HexShellOnePassTubeOnePass = 13
+        HexShellOnePassTubeFourPass = 14
+        HexShellOnePassTubeSixPass = 15
+        HexShellTwoPassTubeEightPass = 16
+        HexCounterCrossFlowUnmixed = 17
+        HexTubeBundle = 18
+        HexSingleSmoothJacket = 19
+        HexCoiledTubing = 20
+        HexPlateAndFrame = 21
+        Type1_ExtBoiling_GapControlled = 22
+        Type2_Mach10_to_1_heating = 23
+        Type3_Mach10_to_1_cooling = 24
+        Type4_Mach5_to_1_heating = 25
+        Type5_Mach5_to_1_cooling = 26
+        Type6_Mach1_to_5_heating = 27
+        Type8_HeatingGaseous2_IncBoiling = 28
+        Type9_CoolingGase_IncB_IncCondens = 29
+        Type12_Perforated_Shell = 30
+        hexSumInput = 31
     End Enum
 
     Friend Enum JctOutputParameters

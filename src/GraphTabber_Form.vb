@@ -950,7 +950,7 @@ Friend Class GraphTabber_Form
         Try
             ' The layout is reset before splitting, so the split starts from a single group.
             GlobalDeclarations.FormGraphTabber.TabbedView1.Controller.ResetLayout()
-            GlobalDeclarations.FormGraphTabber.TabbedView1.Controller.CreateNewDocumentGroup(GlobalDeclarations.FORMGraph.docTabMain, Orientation.Vertical)
+            GlobalDeclarations.FormGraphTabber.TabbedView1.Controller.CreateNewDocumentGroup(GlobalDeclarations.FORMGraph.docTabMain, System.Windows.Forms.Orientation.Vertical)
         Catch ex As Exception
 
         End Try
@@ -977,7 +977,7 @@ Friend Class GraphTabber_Form
     Private Sub Horz(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             GlobalDeclarations.FormGraphTabber.TabbedView1.Controller.ResetLayout()
-            GlobalDeclarations.FormGraphTabber.TabbedView1.Controller.CreateNewDocumentGroup(GlobalDeclarations.FORMGraph.docTabMain, Orientation.Horizontal)
+            GlobalDeclarations.FormGraphTabber.TabbedView1.Controller.CreateNewDocumentGroup(GlobalDeclarations.FORMGraph.docTabMain, System.Windows.Forms.Orientation.Horizontal)
         Catch ex As Exception
 
         End Try

@@ -164,7 +164,7 @@ Partial Class HeatExchanger_Form
     ''' This member implements iSpecWinCurveData, not iCommonJunctionForm, even though it sits in
     ''' this region. Removing iSpecWinCurveData from the Implements list breaks only this member.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -311,7 +311,7 @@ Partial Class HeatExchanger_Form
     ''' The old label stays in its parent's Controls collection unless the caller moves it, and
     ''' later code on this form then uses the new label.
     ''' </summary>
-    Public Property cLBL_ConnectedPipe_Upstream() As Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
+    Public Property cLBL_ConnectedPipe_Upstream() As Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

@@ -58,19 +58,19 @@ Partial Friend Class JunctionCommon
         OutputVolFlowThruAcc = 0
         Select Case JctType
             Case  _
-                GlobalDeclarations.objtypesEnum.objtypeCkValve
+                ComponentData.objtypesEnum.objtypeCkValve
                 With JCheckValve
                     .OutputVolFlowAcc = 0
                     .OutputMassFlowAcc = 0
                 End With
             Case  _
-                GlobalDeclarations.objtypesEnum.objtypeControlValve
+                ComponentData.objtypesEnum.objtypeControlValve
                 With JControlValve
                     .OutputVolFlowAcc = 0
                     .OutputMassFlowAcc = 0
                 End With
             Case  _
-                GlobalDeclarations.objtypesEnum.objtypeHex
+                ComponentData.objtypesEnum.objtypeHex
                 With JHeatExch
                     .OutputVolFlowAcc = 0
                     .OutputMassFlowAcc = 0
@@ -78,7 +78,7 @@ Partial Friend Class JunctionCommon
                     .OutputEnergyAcc = 0
                 End With
             Case  _
-                GlobalDeclarations.objtypesEnum.objtypePump
+                ComponentData.objtypesEnum.objtypePump
                 With JPump
                     .OutputVolFlowAcc = 0
                     .OutputMassFlowAcc = 0
@@ -91,19 +91,19 @@ Partial Friend Class JunctionCommon
                     .OutputMotorPowerAcc = 0
                 End With
             Case  _
-                GlobalDeclarations.objtypesEnum.objtypeReliefValve
+                ComponentData.objtypesEnum.objtypeReliefValve
                 With JReliefValve
                     .OutputVolFlowAcc = 0
                     .OutputMassFlowAcc = 0
                 End With
             Case  _
-                GlobalDeclarations.objtypesEnum.objtypeValve
+                ComponentData.objtypesEnum.objtypeValve
                 With JValve
                     .OutputVolFlowAcc = 0
                     .OutputMassFlowAcc = 0
                 End With
             Case  _
-                GlobalDeclarations.objtypesEnum.objtypeThreeWayValve
+                ComponentData.objtypesEnum.objtypeThreeWayValve
                 With JThreeWayValve
                     ' A three-way valve has two flow paths, each with its own accumulators.
                     .OutputVolFlowAcc1 = 0
@@ -174,7 +174,7 @@ Partial Friend Class JunctionCommon
         UseGrid = AddCheckBoxGridRow(GEGrid, "Design Factor", ToSTR(DesignFactor), 0, 14, "", False, "")
 
         'Initial Pressure or Initial Static Pressure
-        If JctType <> GlobalDeclarations.objtypesEnum.objtypeReservoir And JctType <> GlobalDeclarations.objtypesEnum.objtypeTank Or CommonJctData Then
+        If JctType <> ComponentData.objtypesEnum.objtypeReservoir And JctType <> ComponentData.objtypesEnum.objtypeTank Or CommonJctData Then
             geJctInitialPressureComboText = GetGEJctGridComboListText(0)
             If UnitsExist(InitialPressureUnits) Then
                 UseGrid = AddCheckBoxGridRow(GEGrid, "Initial Pressure/HGL", ToSTR(InitialPressure) & " " & GetCustomDisplayUnit(getInitialPressureUnitFam(), InitialPressureUnits), 5, 6, geJctInitialPressureComboText, False, "")
@@ -273,21 +273,21 @@ Partial Friend Class JunctionCommon
         'Returns true if JCT has reference pressure
         Dim Boolvar As Boolean = False
         Select Case JctType
-            Case GlobalDeclarations.objtypesEnum.objtypeTank
+            Case ComponentData.objtypesEnum.objtypeTank
                 If JTank.IsReferencePressure Then Boolvar = True
-            Case GlobalDeclarations.objtypesEnum.objtypeReservoir
+            Case ComponentData.objtypesEnum.objtypeReservoir
                 Boolvar = True
-            Case GlobalDeclarations.objtypesEnum.objtypeValve
+            Case ComponentData.objtypesEnum.objtypeValve
                 ' Any nonzero ExitType counts as a reference pressure.
                 If JValve.ExitType <> 0 Then Boolvar = True
             ' Type 22 and the empty cases below return False, the same as types not listed at all.
             Case 22
-            Case GlobalDeclarations.objtypesEnum.objtypeFlowSplitter
-            Case GlobalDeclarations.objtypesEnum.objtypeFlowKnown
+            Case ComponentData.objtypesEnum.objtypeFlowSplitter
+            Case ComponentData.objtypesEnum.objtypeFlowKnown
                 If JFlowKnown.UseReferencePressure Then Boolvar = True
-            Case GlobalDeclarations.objtypesEnum.objtypeCv_JEsp
-            Case GlobalDeclarations.objtypesEnum.objtypeMB_Junction
-            Case GlobalDeclarations.objtypesEnum.objtypeFittings
+            Case ComponentData.objtypesEnum.objtypeCv_JEsp
+            Case ComponentData.objtypesEnum.objtypeMB_Junction
+            Case ComponentData.objtypesEnum.objtypeFittings
         End Select
         Return Boolvar
     End Function

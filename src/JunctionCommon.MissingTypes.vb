@@ -39,16 +39,6 @@ Partial Class JunctionCommon
     Public Enum jcSummaryEnum
         sumPercentOpen
     End Enum
-    ''' <summary>Used in SolveMod.29.vb.</summary>
-    Public Enum JctOutputParams
-        EtaDiff
-        Pdiff
-        svDiff
-        Tdiff
-        a_vDiff
-        Sigma_diff
-        VF_Diff
-    End Enum
     ''' <summary>Used in SolveMod.29.vb, SolveMod.62.vb.</summary>
     Public Enum jcttypeEnum
         jctSpray

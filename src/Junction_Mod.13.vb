@@ -361,7 +361,9 @@ Partial Module Junction_Mod
         ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel
         ReadOnly Property cTXT_BaseArea As TextBox
 
+        ReadOnly Property cLBL_ConnectedPipe_Upstream As Label
         ReadOnly Property cLBL_ConnectedPipe_Downstream As Label
+        ReadOnly Property cFormJCTObj As JunctionCommon
 
         ReadOnly Property cBTN_Constants As Button
 

@@ -343,7 +343,7 @@ Partial Friend Class MDI_Form
 
             Case ArrangeWindowsEnum.Horizontal2
                 Resetdocs()
-                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(0), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), Orientation.Horizontal)
+                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(0), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), System.Windows.Forms.Orientation.Horizontal)
                 DockLayer.TabbedView1.Controller.MoveToDocumentGroup(CType(allpanels(1), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), True)
                 DockLayer.TabbedView1.Controller.MoveToDocumentGroup(CType(allpanels(2), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), True)
                 DockLayer.TabbedView1.Controller.MoveToDocumentGroup(CType(allpanels(3), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), True)
@@ -352,18 +352,18 @@ Partial Friend Class MDI_Form
                 Me.SetActiveForm(CType(allpanels(0).Control.Controls(0).Controls(0), Form))
             Case ArrangeWindowsEnum.Vertical2
                 Resetdocs()
-                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(0), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), Orientation.Vertical)
+                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(0), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), System.Windows.Forms.Orientation.Vertical)
                 DockLayer.TabbedView1.Controller.MoveToDocumentGroup(CType(allpanels(1), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), True)
                 DockLayer.TabbedView1.Controller.MoveToDocumentGroup(CType(allpanels(2), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), True)
                 DockLayer.TabbedView1.Controller.MoveToDocumentGroup(CType(allpanels(3), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), True)
                 Me.SetActiveForm(CType(allpanels(0).Control.Controls(0).Controls(0), Form))
             Case ArrangeWindowsEnum.Tile4
                 Resetdocs()
-                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(0), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), Orientation.Vertical)
+                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(0), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), System.Windows.Forms.Orientation.Vertical)
                 DockLayer.TabbedView1.Controller.MoveToDocumentGroup(CType(allpanels(1), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), True)
                 Me.SetActiveForm(CType(allpanels(1).Control.Controls(0).Controls(0), Form))
-                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(1), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), Orientation.Horizontal)
-                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(2), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), Orientation.Horizontal)
+                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(1), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), System.Windows.Forms.Orientation.Horizontal)
+                DockLayer.TabbedView1.Controller.CreateNewDocumentGroup(CType(allpanels(2), DevExpress.XtraBars.Docking2010.Views.Tabbed.Document), System.Windows.Forms.Orientation.Horizontal)
                 Me.SetActiveForm(CType(allpanels(0).Control.Controls(0).Controls(0), Form))
         End Select
 

@@ -257,7 +257,7 @@ Partial Class Orifice_Form
     ''' Assigning through this setter replaces the WithEvents field. The form's Handles clauses then
     ''' move from the old label to the new one.
     ''' </summary>
-    Public Property cLBL_ConnectedPipe_Upstream As Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
+    Public Property cLBL_ConnectedPipe_Upstream As Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get
@@ -322,7 +322,7 @@ Partial Class Orifice_Form
             Return BTN_UpdateGraph
         End Get
     End Property
-    Public ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

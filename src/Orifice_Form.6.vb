@@ -501,7 +501,7 @@ Partial Friend Class Orifice_Form
             If IsAutomatedSizingUsedAny() Then
                 JctConstraints.LoadConstraintList(LST_Constraints, FormJctObj.JctType)
                 For iCounter = 1 To .NumConstraints
-                    ListIndex = Find_ListBox_ListIndex(LST_Constraints, .Constraints(iCounter), False, False)
+                    ListIndex = Find_ListBox_ListIndex(LST_Constraints, .ConstraintName(iCounter), False, False)
                     If ListIndex >= 0 Then
                         LST_Constraints.SetItemChecked(ListIndex, True)
                     End If

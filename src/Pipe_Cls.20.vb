@@ -406,7 +406,7 @@ Partial Friend Class Pipe_Cls
 241:      AmbientFluidType = 0
 242:      AmbientFluidName = "AIR"
 243:      AmbientFluidID = 2810321184
-244:      AmbientFluidPhase = GlobalDeclarations.phaseEnum.PhaseVapor
+244:      AmbientFluidPhase = Fluid_Mod.phaseEnum.phaseSaturatedVapor
 245:      AmbientFluidPressure = 0
 246:      AmbientFluidPressureUnits = "None"
 247:      AmbientFluidVelocity = 0

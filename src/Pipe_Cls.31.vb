@@ -134,12 +134,35 @@ Partial Class Pipe_Cls
         ''' <summary>
         ''' Visual Basic accepts two members with the same value without error. A new member must
         ''' take a number no other member uses, or two properties would share one stored code. The
-        ''' highest code in use is 160.
+        ''' highest code in use is 180.
         ''' </summary>
         pipelistFillingDrainingInitialState = 157                   'Filling/Draining Initial State
         pipelistFillingDrainingInterfaceLocation = 158              'Filling/Draining Initial Liquid-Gas Interface Location
         pipelistFillingDrainingGasInitialPressure = 159           'Filling/Draining Pipe Initial Gas Pressure
         pipelistFillingDrainingGasInitialTemperature = 160           'Filling/Draining Pipe Initial Gas Temperature
+
+        ' Codes that GetPipePropertiesDependentOnPipeProperty (Pipe_Cls.4.vb) chains through. They
+        ' take unused numbers after 160 so that no two of its Select cases share a value.
+        pipelistMaterialSubType = 161
+        pipelistNonCylinderDimension1 = 162
+        pipelistRoughnessHagenWilliams = 163
+        pipelistRoughnessColeFanning = 164
+        pipelistRoughnessManning = 165
+        pipelistRoughnessLamiFlo = 166
+        pipelistRoughnessGPPS3 = 167
+        pipelistP2KLossModel = 168
+        pipelistRoughnessPPIDP = 169
+        pipelistPVVDLD = 170
+        pipelistNonCylinderDimension2 = 171
+        pipelistAmbConvResistance = 172
+        pipelistAmbElevation = 173
+        pipelistAmbWindVel = 174
+        pipelistHTAmbientTemp = 175
+        pipelistHTIsothermalTemp = 176
+        pipelistHTHFwithConvnVal = 177
+        pipelistHT_ConstantHFValue = 178
+        pipelistHT_ConstantHRValue = 179
+        pipelistHTParam = 180
 
     End Enum
 

@@ -14,15 +14,6 @@ Partial Class Pipe_Cls
     Public Enum PipeGeometryEnum
         PG_CoiledPipe
     End Enum
-    ''' <summary>Used in SolveMod.27.vb.</summary>
-    Public Enum RoughnessTypeEnum
-        Colebrook_relative_roughness
-        Laminar
-        Hazen
-        Isothermal
-        UserSpecified
-        Smooth
-    End Enum
     ''' <summary>Used in SolveMod.89.vb.</summary>
     Public Enum solutionStatusEnum
         allNodesComputed

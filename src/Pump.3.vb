@@ -44,7 +44,7 @@ Partial Friend Class Pump
             Select Case GEGrid.RowData(RowNdx)
                 Case CodeBase.Pump.jctpumplistItems.jctpumplistPumpType, CodeBase.Pump.jctpumplistItems.jctpumplistPumpConstants, CodeBase.Pump.jctpumplistItems.jctpumplistCurrentConfig, CodeBase.Pump.jctpumplistItems.jctpumplistAllConfigs, CodeBase.Pump.jctpumplistItems.jctpumplistRefDensity, CodeBase.Pump.jctpumplistItems.jctpumplistRefInletConditions
                     'This is a special case where the data is set when the pump model is set
-                    If SourcePump.PumpCategory = CodeBase.Pump.PumpCategoryEnum.PumpCategoryPD Then
+                    If SourcePump.PumpCategory = GlobalDeclarations.pumpCategoryEnum.PositiveDisplacement Then
                         ' Speed and ImpellerData are reset to -1 and 1001 only when the model
                         ' changes, and before PumpType is assigned. A target already of the same
                         ' type keeps its own speed and impeller values.
@@ -106,7 +106,7 @@ Partial Friend Class Pump
                             ' PumpCategory now equals the source's. The takeoff junction links are
                             ' kept only for the takeoff/feed category and reset to -1 for every
                             ' other.
-                            If Not PumpCategory = CodeBase.Pump.PumpCategoryEnum.PumpCategoryTakeOffOrFeedUltimateFlow Then
+                            If Not PumpCategory = GlobalDeclarations.pumpCategoryEnum.MultistageWithTakeoff Then
                                 UpstreamJctForTakeoffCalcs = -1 : DownstreamJctForTakeoffCalcs = -1
                             End If
 
@@ -686,7 +686,7 @@ Partial Friend Class Pump
 
                                     Stagnation = SourcePump.Stagnation
 
-                                    If Not PumpCategory = CodeBase.Pump.PumpCategoryEnum.PumpCategoryTakeOffOrFeedUltimateFlow Then
+                                    If Not PumpCategory = GlobalDeclarations.pumpCategoryEnum.MultistageWithTakeoff Then
                                         UpstreamJctForTakeoffCalcs = -1 : DownstreamJctForTakeoffCalcs = -1
                                     End If
 

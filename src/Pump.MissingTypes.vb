@@ -24,9 +24,4 @@ Partial Class Pump
         pressureDPGage
         pressureInletStagnationPressureRatio
     End Enum
-    ''' <summary>Used in Pump.3.vb.</summary>
-    Public Enum PumpCategoryEnum
-        PumpCategoryPD
-        PumpCategoryTakeOffOrFeedUltimateFlow
-    End Enum
 End Class

@@ -113,8 +113,8 @@ Partial Friend Class Pump_Form
 			FormJctObj.SpecificJunctionType.ParentJctIndex = -CurrentJctIndex
 		End If
 		LoadUnits()
-		LoadCustomData(CMB_CustomList, Constants.JCT_PUMP)
-		LoadJctsIntoCombo(CMB_SameAs, Constants.JCT_PUMP, False, FormJctObj.Number, False, False, True, False)
+		LoadCustomData(CMB_CustomList, GlobalDeclarations.JunctionTypeEnum.PUMP)
+		LoadJctsIntoCombo(CMB_SameAs, GlobalDeclarations.JunctionTypeEnum.PUMP, False, FormJctObj.Number, False, False, True, False)
 		SetCurrentConfigCombos()
 		'WO 6448
 		ParentIndex = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
@@ -143,7 +143,7 @@ Partial Friend Class Pump_Form
 		HighlightOn = CheckHighlight()
 		' The key event is sent while LoadFlag is still True, so ToggleHighlightTwice skips its
 		' work during this call.
-		PumpForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(Constants.KEY_TOGGLE_HIGHLIGHT))
+		PumpForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
 		LoadFlag = False
 		' Elevation is filled from the last used value only when the loaded data left it blank.
 		If String.IsNullOrEmpty(TXT_Elevation.Text) Then SetLastElevationData(CMB_ElevationUnits, TXT_Elevation)
@@ -181,8 +181,8 @@ Partial Friend Class Pump_Form
 		' line.
 		If EXE_Mode Then On Error GoTo ErrHandler
 		
-		UpstreamPipeNum = FormJctObj.PipeNumber(Constants.X_UPSTREAM)
-		DownstreamPipeNum = FormJctObj.PipeNumber(Constants.X_DOWNSTREAM)
+		UpstreamPipeNum = FormJctObj.PipeNumber(1)
+		DownstreamPipeNum = FormJctObj.PipeNumber(2)
 		
 		If UpstreamPipeNum > 0 Then
 			LBL_ConnectedPipe_Upstream.Text = CStr(UpstreamPipeNum)

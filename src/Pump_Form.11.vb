@@ -59,23 +59,23 @@ Partial Friend Class Pump_Form
                 If OPT_Type_CompressorMap.Checked Then
                     P.PumpCategory = 5
                 Else
-                    P.PumpCategory = Pump.PumpCategories.iCentrifugal
+                    P.PumpCategory = GlobalDeclarations.pumpCategoryEnum.Centifugal
                 End If
 
                 ' Checked after the centrifugal and compressor-map choice so that interstage bleed
                 ' flow overrides the category just set.
                 If FRM_InterstageBleedFlow.AFTChecked Then
-                        P.PumpCategory = Pump.PumpCategories.iIntermediateTakeOff
+                        P.PumpCategory = GlobalDeclarations.pumpCategoryEnum.MultistageWithTakeoff
                     End If
             Else
                 If OPT_Category_PD.Checked Then
-                    P.PumpCategory = Pump.PumpCategories.iPositiveDisplacement
+                    P.PumpCategory = GlobalDeclarations.pumpCategoryEnum.PositiveDisplacement
                 Else
                     If OPT_Category_Fan.Checked Then
-                        P.PumpCategory = Pump.PumpCategories.iFan
+                        P.PumpCategory = GlobalDeclarations.pumpCategoryEnum.Fan
                     Else
                         If OPT_Category_PAT.Checked Then
-                                P.PumpCategory = Pump.PumpCategories.iPAT
+                                P.PumpCategory = GlobalDeclarations.pumpCategoryEnum.PAT
                             End If
                         End If
                     End If
@@ -84,7 +84,7 @@ Partial Friend Class Pump_Form
 
             ' When accumulation head is off, its fields are zeroed so old values do not persist.
             ' Other categories leave these fields untouched.
-            If P.PumpCategory = Pump.PumpCategories.iPositiveDisplacement Then
+            If P.PumpCategory = GlobalDeclarations.pumpCategoryEnum.PositiveDisplacement Then
                 If FRM_PDAccHead.AFTChecked Then
                     P.CalcPDAccHead = True
                     P.PDAccHead_PumpType = CMB_AccHead_PumpType.RENVEVIAListSelectedValue
@@ -106,7 +106,7 @@ Partial Friend Class Pump_Form
             ' -1 marks the side not used for takeoff calculations. Exactly one side is set for
             ' interstage bleed flow, and both are -1 otherwise.
             Select Case P.PumpCategory
-                Case Is = Pump.PumpCategories.iIntermediateTakeOff
+                Case Is = GlobalDeclarations.pumpCategoryEnum.MultistageWithTakeoff
                     If OPT_UpstreamJct.Checked Then
                         P.UpstreamJctForTakeoffCalcs = -1
                         P.DownstreamJctForTakeoffCalcs = CMB_SelectDownstreamJct.RENVEVIAListSelectedValue
@@ -122,30 +122,30 @@ Partial Friend Class Pump_Form
             ' Reciprocating compressor is tested before the fixed-condition options. If no type
             ' option is checked, PumpType keeps its previous value.
             If OPT_Type_PumpCurve.Checked Then
-                .PumpType = Pump.PumpTypes.iPumpType
+                .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCurve
             Else
                 If OPT_ReciprocatingCompressor.Checked Then
-                    .PumpType = Pump.PumpTypes.iReciprocatingCompressor
+                    .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeReciprocatingCompressor
                 Else
                     If OPT_Type_VolumetricFlowFixed.Checked Then
-                        .PumpType = Pump.PumpTypes.iVolFlow
+                        .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeVolFlow
                     Else
                         If OPT_Type_MassFlowFixed.Checked Then
-                            .PumpType = Pump.PumpTypes.iMassFlow
+                            .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeMassFlow
                         Else
                             If OPT_Type_HeadRiseFixed.Checked Then
-                                .PumpType = Pump.PumpTypes.iHeadRise
+                                .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeFixedHeadRise
                             Else
                                 If OPT_Type_PressureRiseFixed.Checked Then
-                                    .PumpType = Pump.PumpTypes.iPressureRise
+                                    .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeFixedPressureRise
                                 Else
                                     If OPT_Type_FixedCompressionRatio.Checked Then
-                                        .PumpType = Pump.PumpTypes.iFixedCompressionRatio
+                                        .PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeFixedCompressionRatio
                                     Else
                                         ' The compressor map uses the curve type, so it takes the
                                         ' curve branch below.
                                         If OPT_Type_CompressorMap.Checked Then
-                                            P.PumpType = Pump.PumpTypes.iPumpType
+                                            P.PumpType = GlobalDeclarations.PumpTypeEnum.PumpTypeCurve
                                         End If
                                     End If
                                 End If
@@ -156,7 +156,7 @@ Partial Friend Class Pump_Form
             End If
 
             Select Case .PumpType
-                Case Pump.PumpTypes.iPumpType
+                Case GlobalDeclarations.PumpTypeEnum.PumpTypeCurve
 
                     ' Any result other than 0 or 1 leaves speed and control values unchanged.
                     Select Case CommonControls.GetOption(FRM_Speed, -1)
@@ -176,7 +176,7 @@ Partial Friend Class Pump_Form
                             End If
                             P.ControlValue = 0.0
                             P.ControlUnits = "None"
-                            P.ControlType = Pump.ControlTypes.iNone
+                            P.ControlType = CodeBase.Pump.ControlTypes.iNone
                         Case 1 'Control Pressure or Flowrate.
                             ' Control mode always runs at full speed with no minimum.
                             P.Speed = 1.0
@@ -226,8 +226,8 @@ Partial Friend Class Pump_Form
                         P.UpdateBEP(I, 0, -1, 0)
                     Next I
 
-                Case Pump.PumpTypes.iVolFlow, Pump.PumpTypes.iMassFlow
-                    .ControlType = Pump.ControlTypes.iNone
+                Case GlobalDeclarations.PumpTypeEnum.PumpTypeVolFlow, GlobalDeclarations.PumpTypeEnum.PumpTypeMassFlow
+                    .ControlType = CodeBase.Pump.ControlTypes.iNone
                     .ControlValue = 0.0
                     .ControlUnits = "None"
 
@@ -261,10 +261,10 @@ Partial Friend Class Pump_Form
 
                 ' A reciprocating compressor leaves speed, control, design and efficiency values
                 ' as previously stored.
-                Case Pump.PumpTypes.iReciprocatingCompressor
+                Case GlobalDeclarations.PumpTypeEnum.PumpTypeReciprocatingCompressor
 
-                Case Pump.PumpTypes.iHeadRise, Pump.PumpTypes.iPressureRise, Pump.PumpTypes.iFixedCompressionRatio
-                    .ControlType = Pump.ControlTypes.iNone
+                Case GlobalDeclarations.PumpTypeEnum.PumpTypeFixedHeadRise, GlobalDeclarations.PumpTypeEnum.PumpTypeFixedPressureRise, GlobalDeclarations.PumpTypeEnum.PumpTypeFixedCompressionRatio
+                    .ControlType = CodeBase.Pump.ControlTypes.iNone
                     .ControlValue = 0.0
                     .ControlUnits = "None"
 
@@ -334,7 +334,7 @@ Partial Friend Class Pump_Form
                     P.SlurryEffDeratingType = CommonControls.GetOption(FRM_EffDerating, -1)
                     ' The efficiency derating value changes only for a user value with a non-blank
                     ' box. Otherwise the stored value stays.
-                    If P.SlurryEffDeratingType = Pump.DerateTypes.iUserSpecValue And Not String.IsNullOrEmpty(TXT_EffDerating.Text) Then
+                    If P.SlurryEffDeratingType = CodeBase.Pump.DerateTypes.iUserSpecValue And Not String.IsNullOrEmpty(TXT_EffDerating.Text) Then
                         P.SlurryEffDeratingValue = CommonNumbers.CSingle(TXT_EffDerating.Text, False, False)
                     End If
 
@@ -362,11 +362,11 @@ Partial Friend Class Pump_Form
 
             ' ThermalPercentage is always reset to 0 percent. The type set here is replaced from
             ' the option group below.
-            .ThermalEffType = Pump.FricTypes.iNoLosses
+            .ThermalEffType = CodeBase.Pump.FricTypes.iNoLosses
             .ThermalPercentage = 0
             .ThermalPercentageUnits = "Percent"
             .ThermalEffType = CommonControls.GetOption(FRM_CompressionThermodynamics, -1)
-            If P.ThermalEffType = Pump.FricTypes.iUserSpecValue Then
+            If P.ThermalEffType = CodeBase.Pump.FricTypes.iUserSpecValue Then
                 P.PolytropicConstant = CommonNumbers.CSingle(TXT_PolytropicConstant.Text, False, False)
             End If
 
@@ -390,14 +390,14 @@ Partial Friend Class Pump_Form
                 .Stagnation = 1
                 'Pump lowering pressure units do not work with gas fluid type.  The results do not allow the flowrate
                 '   to increase when lowering the system pressure.  It is unclear how this problem might be resolved.
-                .ThermalEffType = Pump.FricTypes.iNoLosses
+                .ThermalEffType = CodeBase.Pump.FricTypes.iNoLosses
                 .PolytropicConstant = 0 'Assume isentropic compression.
                 .IntegralCheckValve = False
             End If
 
             ' These viscosity and maximum-efficiency values are reset on every transfer.
             .ViscosityCorrection = 0
-            .MaxEfficiencyType = Pump.MaxEfficiencyTypes.iMinimum
+            .MaxEfficiencyType = CodeBase.Pump.MaxEfficiencyTypes.iMinimum
             .MaxEfficiencyFlow = 0.0
             .MaxEfficiencyFlowUnits = "None"
 
@@ -415,7 +415,7 @@ Partial Friend Class Pump_Form
             Else
                 Select Case CommonControls.GetOption(FRM_NumParallelPumps, -1)
                     Case 0
-                        .NumPumps = Pump.NumPumpsTypes.iNoPumps
+                        .NumPumps = CodeBase.Pump.NumPumpsTypes.iNoPumps
                     Case 1
                         .NumPumps = CommonNumbers.CInteger(CMB_NumPumps.Text, False)
                     Case 2

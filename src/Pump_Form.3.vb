@@ -406,7 +406,7 @@ Partial Class Pump_Form
     ''' Implements the transient interface, while the downstream label below implements the common
     ''' junction interface. Each is reachable only through its own interface.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get
@@ -497,7 +497,7 @@ Partial Class Pump_Form
     ''' One property serves both the curve-data and transient interfaces. Both read the same
     ''' FormJctObj.
     ''' </summary>
-    Public ReadOnly Property cFormJctObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJctObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionTransientform.cFormJCTObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

@@ -430,32 +430,32 @@ Partial Friend Class Pump_Form
             If (OPT_HydroModel_MC.Checked = True Or OPT_Category_PD.Checked = True) Then
 
                 If OPT_Trans_None.Checked = True Then
-                    .TransientModel = Pump.TransientModelEnum.None_Model
+                    .TransientModel = CodeBase.Pump.TransientModelEnum.None_Model
 
                 ElseIf OPT_Trans_vTime.Checked = True Then
-                    .TransientModel = Pump.TransientModelEnum.XY_Model
+                    .TransientModel = CodeBase.Pump.TransientModelEnum.XY_Model
 
                 ElseIf OPT_Trans_Startup.Checked = True Then
-                    .TransientModel = Pump.TransientModelEnum.Main_Startup_Model
+                    .TransientModel = CodeBase.Pump.TransientModelEnum.Main_Startup_Model
 
                 ElseIf OPT_Trans_Trip.Checked = True Then
-                    .TransientModel = Pump.TransientModelEnum.Main_Trip_Model
+                    .TransientModel = CodeBase.Pump.TransientModelEnum.Main_Trip_Model
 
                 End If
 
             ElseIf OPT_HydroModel_4Q.Checked = True Then
 
                 If OPT_Trans_None.Checked = True Then
-                    .TransientModel = Pump.TransientModelEnum.Four_Q_None_Model
+                    .TransientModel = CodeBase.Pump.TransientModelEnum.Four_Q_None_Model
 
                 ElseIf OPT_Trans_vTime.Checked = True Then
-                    .TransientModel = Pump.TransientModelEnum.Four_Q_XY_Model
+                    .TransientModel = CodeBase.Pump.TransientModelEnum.Four_Q_XY_Model
 
                 ElseIf OPT_Trans_Startup.Checked = True Then
-                    .TransientModel = Pump.TransientModelEnum.Four_Q_Startup_Model
+                    .TransientModel = CodeBase.Pump.TransientModelEnum.Four_Q_Startup_Model
 
                 ElseIf OPT_Trans_Trip.Checked = True Then
-                    .TransientModel = Pump.TransientModelEnum.Four_Q_Trip_Model
+                    .TransientModel = CodeBase.Pump.TransientModelEnum.Four_Q_Trip_Model
 
                 End If
 
@@ -544,17 +544,17 @@ Partial Friend Class Pump_Form
                         ' fills neither event, apart from the first event's parameter set above, 1
                         ' fills only the first event, and 2 fills both.
                         If (i = 0 And .AbsoluteTime >= 1) Or (i = 1 And .AbsoluteTime >= 2) Then
-                            If .EventParameter(i) = Junction_Mod.Pump.ParameterEnum.CostFunction Then
+                            If .EventParameter(i) = CodeBase.Pump.ParameterEnum.CostFunction Then
                                 ' For a cost function event, the operator holds the numeric part
                                 ' of the multi-condition control's current ID, which is the ID
                                 ' after its first character. Time location and no junction are
                                 ' then forced.
                                 .EventOperator(i) = CInteger(CType(FRM_EventTab_FirstEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1), False)
                                 .EventValueUnits(i) = "sec"
-                                .EventFirstLocation(i) = Junction_Mod.Pump.EventLocationEnum.Time_Location
+                                .EventFirstLocation(i) = CodeBase.Pump.EventLocationEnum.Time_Location
                                 .EventFirstObject(i) = 0
-                                .EventSecondLocation(i) = Junction_Mod.Pump.EventLocationEnum.NoLocation
-                                .EventSecondObject(i) = Junction_Mod.Pump.EventJunctionEnum.NoJunction
+                                .EventSecondLocation(i) = CodeBase.Pump.EventLocationEnum.NoLocation
+                                .EventSecondObject(i) = CodeBase.Pump.EventJunctionEnum.NoJunction
                             Else
                                 .EventOperator(i) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
 
@@ -582,13 +582,13 @@ Partial Friend Class Pump_Form
                         If (i = 0 And .AbsoluteTime >= 1) Or (i = 1 And .AbsoluteTime >= 2) Then
                             .EventParameter(i) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
 
-                            If .EventParameter(i) = Junction_Mod.Pump.ParameterEnum.CostFunction Then
+                            If .EventParameter(i) = CodeBase.Pump.ParameterEnum.CostFunction Then
                                 .EventOperator(i) = CInteger(CType(FRM_EventTab_SecondEvent.Tag, TransEventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1), False)
                                 .EventValueUnits(i) = "sec"
-                                .EventFirstLocation(i) = Junction_Mod.Pump.EventLocationEnum.Time_Location
+                                .EventFirstLocation(i) = CodeBase.Pump.EventLocationEnum.Time_Location
                                 .EventFirstObject(i) = 0
-                                .EventSecondLocation(i) = Junction_Mod.Pump.EventLocationEnum.NoLocation
-                                .EventSecondObject(i) = Junction_Mod.Pump.EventJunctionEnum.NoJunction
+                                .EventSecondLocation(i) = CodeBase.Pump.EventLocationEnum.NoLocation
+                                .EventSecondObject(i) = CodeBase.Pump.EventJunctionEnum.NoJunction
                             Else
                                 .EventOperator(i) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
 
@@ -623,15 +623,15 @@ Partial Friend Class Pump_Form
                 ' model, and both event tables are empty.
                 If .TransientSpecialCondition > 0 Then
                     If OPT_Trans_None.Checked = True Then
-                        .TransientSpecialCondition = Pump.SpecialTransitionEnum.Nothing
+                        .TransientSpecialCondition = CodeBase.Pump.SpecialTransitionEnum.Nothing
                     End If
                     If .FourQuadData.NumDataPoints = 0 Then
                         ' There is no four quadrant data 
-                        If .TransientModel = Pump.TransientModelEnum.None_Model Then
+                        If .TransientModel = CodeBase.Pump.TransientModelEnum.None_Model Then
                             ' there is no transient data either, are there ?
                             If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then
                                 ' No complete Transient Model 
-                                .TransientSpecialCondition = Pump.SpecialTransitionEnum.Nothing
+                                .TransientSpecialCondition = CodeBase.Pump.SpecialTransitionEnum.Nothing
                             End If
                         End If
                     End If

@@ -159,7 +159,7 @@ Friend Class RawDataSetMgr
         If DataSetIndex > 0 Then
             With mvarRawDataSet(DataSetIndex)
                 For i = 1 To .NumRefObjects
-                    If .RefObj(i) = ObjTag Then
+                    If .RefObject(i) = ObjTag Then
                         IsObjectReferenced = True
                         Exit For
                     End If
@@ -346,7 +346,7 @@ Friend Class RawDataSetMgr
             ' set. i advances only when the entry stays; after a move, the loop relies on the next
             ' entry now sitting at i.
             Do While i <= RawDataSet(OldSetIndex).NumRefObjects
-                ObjTag = RawDataSet(OldSetIndex).RefObj(i)
+                ObjTag = RawDataSet(OldSetIndex).RefObject(i)
                 ObjScenarioNum = RawDataSet(OldSetIndex).RefObjectScenarioNum(i)
                 If ObjScenarioNum = ScenarioMgr.CurrentNumber Then
 

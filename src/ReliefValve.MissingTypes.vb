@@ -7,8 +7,4 @@ Partial Class ReliefValve
     Public Enum rvtypeEnum
         RV_OPEN_Renamed
     End Enum
-    ''' <summary>Used in SOLVMOD2.35.vb.</summary>
-    Public Enum ValveTypeEnum
-        Control_Valve
-    End Enum
 End Class

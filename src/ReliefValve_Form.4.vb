@@ -80,7 +80,7 @@ Partial Friend Class ReliefValve_Form
     ''' This property has no Implements clause. The iSpecWinOptimization member for the same label
     ''' is the private property further down.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             cLBL_ConnectedPipe_Upstream = LBL_ConnectedPipe_Upstream
         End Get
@@ -147,7 +147,7 @@ Partial Friend Class ReliefValve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             cFormJctObj = FormJctObj
         End Get

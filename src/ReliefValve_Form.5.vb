@@ -292,7 +292,7 @@ UnloadJctDataTrap:
 		Exit Sub
 		
 LoadCustomTrap: 
-		Call DescribeError("Programmer error in JctForm:cShowCustomJctEdit.")
+		Call ShowError("Programmer error in JctForm:cShowCustomJctEdit.")
 		
 	End Sub
 	
@@ -354,7 +354,7 @@ LoadCustomTrap:
 CopyOtherJctPipeTrap: 
 		' A cancel error is a user cancel and is not reported.
 		If Err.Number <> CancelError Then
-			Call DescribeError("Programmer Error In Reliefvalve_Form:CopyOtherJct.")
+			Call ShowError("Programmer Error In Reliefvalve_Form:CopyOtherJct.")
 		End If
 
 	End Sub

@@ -182,10 +182,10 @@ Partial Class ReliefValve_Form
         End If
 
         Call Load_Units()
-        Call Junction_Mod.LoadCustomData(CMB_CustomList, CodeBase.JuncTypes.ReliefValve)
+        Call Junction_Mod.LoadCustomData(CMB_CustomList, GlobalDeclarations.JunctionTypeEnum.RELIEF_VALVE)
         Call LoadPipeListCombo(CMB_RemotePipe)
 
-        Call Junction_Mod.LoadJctsIntoCombo(CMB_SameAs, CodeBase.JuncTypes.ReliefValve, False, FormJctObj.Number, False, False, True, False)
+        Call Junction_Mod.LoadJctsIntoCombo(CMB_SameAs, GlobalDeclarations.JunctionTypeEnum.RELIEF_VALVE, False, FormJctObj.Number, False, False, True, False)
         Call Junction_Mod.LoadUserBaseAreaTypes(CMB_BaseAreaType, 0, False)
 
         ' With index 0, the parent lookup uses the number of JctObj(0).

@@ -291,10 +291,10 @@ Partial Module SOLVMOD2
                                 If ((JctObj(JctIndex).JctType = GlobalDeclarations.TypeOfJctEnum.eNormalJct) _
                                 Or (JctObj(JctIndex).JctType = GlobalDeclarations.TypeOfJctEnum.eElevationChange)) And (JctObj(JctIndex).FlowJct <> 0.0) Then 'Only allow for 1 legs flow to use simple flow summation check for flow at junction for normal junctions
                                     TotalFlowAtJct = JctObj(JctIndex).FlowJct
-                                ElseIf (JctObj(JctIndex).JctType = GlobalDeclarations.TypeOfJctEnum.eSpray) And SprayTypeJctIsOpen(JctIndex) Then
+                                ElseIf (JctObj(JctIndex).JctType = GlobalDeclarations.TypeOfJctEnum.eSpray) And SprayJctIsOpen(JctIndex) Then
                                     'If we are spray and open, the spray flow is a known flow
                                     TotalFlowAtJct = -JctObj(JctIndex).JSpray.FlowOut      'Spray flow
-                                ElseIf (ReliefValveType(JctIndex) = ReliefTypeEnum.RELIEF_VALVE_SONICFAN) And SprayTypeJctIsOpen(JctIndex) Then
+                                ElseIf (ReliefValveType(JctIndex) = ReliefTypeEnum.RELIEF_VALVE_SONICFAN) And SprayJctIsOpen(JctIndex) Then
                                     'If we are relief valve that is open, the capacity spray flow is a known
                                     TotalFlowAtJct = -JctObj(JctIndex).JReliefValve.MDotSpray
                                 Else

@@ -182,7 +182,7 @@ Partial Module SOLVMOD2
                         ' The spray loss is added only when the spray has a single open leg and is
                         ' open. Otherwise only the KLJ part counts.
                         If JctObj(jct).NumOpenLegsAtJct = 1 _
-                            And SprayTypeJctIsOpen(jct) Then
+                            And SprayJctIsOpen(jct) Then
                             If JctObj(jct).JSpray.LossType = 0 Then
                                 tmpKFactor = tmpKFactor + _
                                     FindKFactorOrifice(jct, mdot, DownPipe)
@@ -364,7 +364,7 @@ Partial Module SOLVMOD2
                         UpdateSprayJcts_Arrow()
                         tmpKFactor = KLJ_DownJctFlowPositive(Pipe)
                         If JctObj(jct).NumOpenLegsAtJct = 1 _
-                            And SprayTypeJctIsOpen(jct) Then
+                            And SprayJctIsOpen(jct) Then
                             If JctObj(jct).JSpray.LossType = 0 Then
                                 tmpKFactor = tmpKFactor + _
                                         FindKFactorOrifice(jct, mdot, DownPipe)
@@ -469,7 +469,7 @@ Partial Module SOLVMOD2
                         UpdateSprayJcts_Arrow()
                         tmpKFactor = KLJ_UpJctFlowNegative(Pipe)
                         If JctObj(jct).NumOpenLegsAtJct = 1 _
-                            And SprayTypeJctIsOpen(jct) Then
+                            And SprayJctIsOpen(jct) Then
                             If JctObj(jct).JSpray.LossType = 0 Then
                                 tmpKFactor = tmpKFactor + _
                                         FindKFactorOrifice(jct, mdot, DownPipe)
@@ -559,7 +559,7 @@ Partial Module SOLVMOD2
                         UpdateSprayJcts_Arrow()
                         tmpKFactor = KLJ_DownJctFlowNegative(Pipe)
                         If JctObj(jct).NumOpenLegsAtJct = 1 _
-                            And SprayTypeJctIsOpen(jct) Then
+                            And SprayJctIsOpen(jct) Then
                             If JctObj(jct).JSpray.LossType = 0 Then
                                 tmpKFactor = tmpKFactor + _
                                         FindKFactorOrifice(jct, mdot, DownPipe)

@@ -157,7 +157,7 @@ Partial Module SOLVMOD2
         'INITIALIZE TO THE FALSE CONDITION, AND LATER DETERMINE IF SPRAY JCT IS CHOKING (IF IT IS OPEN CORRECTLY)
         JctObjectData.JSpray.IsChoked = False
         ' IsChoked is cleared first, so a closed spray junction always reports not choked.
-        If SprayTypeJctIsOpen(JctNum) Then
+        If SprayJctIsOpen(JctNum) Then
           'GET THE STAGNATION CONDITIONS UPSTREAM OF THE SPRAY JUNCTION
           UpstreamGamma = GetGammaAtSprayJct(JctNum)
           UpstreamZ = GetZAtSprayJct(JctNum)

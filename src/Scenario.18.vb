@@ -297,7 +297,7 @@ Partial Class Scenario
 
         If EXE_Mode Then On Error Resume Next
 
-        With TransientData.TransientControl
+        With TransientData.bhk
 
             ' CopyLevel 0 copies every group and 1 to 5 copy one group each. Levels 1 and 2
             ' both copy TimeUnits, which the start and stop times share. The Filling ATR

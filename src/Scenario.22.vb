@@ -861,7 +861,7 @@ exittoolbar:
             Dim ModuleStateString As String
 
             Select Case ModuleIndex
-                Case ComponentData.ModuleEnum.modGscDbSysProp
+                Case GlobalDeclarations.ModuleEnum.ModuleGSC
                     ' From the scenario data, return the use state for this scenario.
                     If Me.ScenarioGscAccess = 1 Then
                         ModuleStateString = "Use"
@@ -870,7 +870,7 @@ exittoolbar:
                     Else
                         ModuleStateString = "Unavailable"
                     End If
-                Case ComponentData.ModuleEnum.modTStSimulate
+                Case GlobalDeclarations.ModuleEnum.ModuleXTS
                     ' An analysis type other than 1 or 2 leaves the string unset, so Nothing is
                     ' returned. The other modules do the same for values not listed.
                     If Me.ScenarioAnalysisType = 1 Then
@@ -886,7 +886,7 @@ exittoolbar:
 
                     End If
 
-                Case ComponentData.ModuleEnum.modDistConStSimulate
+                Case GlobalDeclarations.ModuleEnum.ModuleSSL
                     If Me.ScenarioSSLModel = 1 Then
                         ModuleStateString = "Disable"
                     ElseIf Me.ScenarioSSLModel = 2 Then
@@ -896,7 +896,7 @@ exittoolbar:
                     Else
 
                     End If
-                Case ComponentData.ModuleEnum.modANS
+                Case GlobalDeclarations.ModuleEnum.ModuleANS
                     If Me.ScenarioSizingAccess = 0 Then
                         ModuleStateString = "Unavailable"
                     ElseIf Me.ScenarioSizingAccess = 1 Then
@@ -906,7 +906,7 @@ exittoolbar:
                     Else
 
                     End If
-                Case ComponentData.ModuleEnum.modPFA
+                Case GlobalDeclarations.ModuleEnum.ModulePFA
                     If Me.ScenarioPFAAccess = 0 Then
                         ModuleStateString = "Unavailable"
                     ElseIf Me.ScenarioPFAAccess = 2 Then
@@ -934,9 +934,9 @@ exittoolbar:
         With OptionsList
             ' Keys are ModuleEnum values that GetScenarioModuleStateValue accepts. Dictionary.Add
             ' throws on a repeated key.
-            .Add(ComponentData.ModuleEnum.modGscDbSysProp, "Goal Seek & Control (GSC)")
-            .Add(ComponentData.ModuleEnum.modTStSimulate, "Extended Time Simulation (XTS)")
-            .Add(ComponentData.ModuleEnum.modANS, "Automated Network Sizing (ANS)")
+            .Add(GlobalDeclarations.ModuleEnum.ModuleGSC, "Goal Seek & Control (GSC)")
+            .Add(GlobalDeclarations.ModuleEnum.ModuleXTS, "Extended Time Simulation (XTS)")
+            .Add(GlobalDeclarations.ModuleEnum.ModuleANS, "Automated Network Sizing (ANS)")
         End With
 
         Return OptionsList

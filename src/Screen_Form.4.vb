@@ -395,7 +395,7 @@ Partial Friend Class Screen_Form
     ''' This property does not implement either interface. The iSpecWinOptimization member further
     ''' down exposes the same label, and its setter replaces the field itself.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get
@@ -464,7 +464,7 @@ Partial Friend Class Screen_Form
         End Get
     End Property
 
-    Public ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

@@ -154,7 +154,7 @@ Partial Friend Class Screen_Form
             Call JctConstraints.LoadConstraintList(Me.LST_Constraints, 14)
             For i = 1 To .NumConstraints
                 ' Constraints that are not in the loaded list are skipped without notice.
-                j = Find_ListBox_ListIndex(Me.LST_Constraints, .CheckConstraints(i), False, False)
+                j = Find_ListBox_ListIndex(Me.LST_Constraints, .ConstraintName(i), False, False)
                 If j >= 0 Then Me.LST_Constraints.SetItemChecked(j, True)
             Next i
             ' The select buttons are disabled when the constraint list is empty.

@@ -297,7 +297,7 @@ Friend Class SelectScenario_Form
             For k = 1 To .NumberOfSelectedScenarios
 
                 i = 1
-                Do While GRD_SelectScenarios.RowData(i) <> .SelectedScenarioIndex(k)
+                Do While GRD_SelectScenarios.RowData(i) <> .SelectedScenarios(k)
                     i = i + 1
 
                     If i > GRD_SelectScenarios.Rows - 1 Then

@@ -180,7 +180,7 @@ Partial Friend Class Separator_Form
         End Get
     End Property
 
-    Public ReadOnly Property cFormJCTObj() As JunctionCommon
+    Public ReadOnly Property cFormJCTObj() As JunctionCommon Implements iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -338,7 +338,7 @@ Partial Friend Class Separator_Form
         End Get
     End Property
 
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

@@ -34,6 +34,7 @@ Partial Friend Class SizingCostDatabase_UC
     Private Enum dbGRDAssignValveColEnum
         colWkspNumber = 0
         colName = 1
+        colGroupName = colName
         colAllCDBs = 2
         colSelectedCDBs = 3
     End Enum
@@ -51,6 +52,8 @@ Partial Friend Class SizingCostDatabase_UC
 
     Private Enum dbGRDAssignJctColEnum
         colWkspNumber = 0
+        ' The junction name is in column 0 (the modify grid's layout: 0 name, 1 junction type).
+        colGroupName = 0
         colJctType = 1
         colAllCDBs = 2
         colSelectedCDBs = 3
@@ -58,6 +61,8 @@ Partial Friend Class SizingCostDatabase_UC
 
     Private Enum dbGRDAssignPipeColEnum
         colGroupName = 0
+        ' The workspace number is the cell data of the first column.
+        colWkspNumber = 0
         colName = 1
         colAllCDBs = 2
         colSelectedCDBs = 3
@@ -72,6 +77,7 @@ Partial Friend Class SizingCostDatabase_UC
     Private Enum dbGRDAssignPumpColEnum
         colWkspNumber = 0
         colName = 1
+        colGroupName = colName
         colAllCDBs = 2
         colSelectedCDBs = 3
     End Enum
@@ -106,6 +112,22 @@ Partial Friend Class SizingCostDatabase_UC
         colMultipliersEndCol = 10
         colDurationStartCol = 11
         colDurationEndCol = 12
+
+        ' Names used by SizingCostDatabase_UC.3.vb and .6.vb for the pipes-tab columns, set from
+        ' the pipe layout built in SizingCostDatabase_UC.4.vb (0 group, 1 apply to group, 2-5 the
+        ' four multipliers in order, 6 apply to group, 7 Full / 8 Partial radios, 9 Start, 10 End).
+        ' The cost set number is the cell data of the group column.
+        colCostSetNumber = 0
+        colAllPipesInGroup = 1
+        colCostMult = 2
+        colNPipes = 3
+        colMatCost = 4
+        colMFR = 5
+        colNonConforming = 6
+        colUseNoCostGroupModifier = 7
+        colDur_NominalCostDB = 8
+        colCost_NominalCostDB = 9
+        colUsed_NominalCostDB = 10
     End Enum
     Private Enum dbGRDModifyJctColEnum
         colWkspNumber = 0
@@ -135,6 +157,11 @@ Partial Friend Class SizingCostDatabase_UC
         colDurPartial = 8
         colDurStart = 9
         colDurEnd = 10
+        colUseMult = colApplyAllMultipliers
+        colUseFullDur = colApplyAllDuration
+        ' Guess: the column hidden on the pipes tab because "a pipe doesn't have service life"
+        ' is taken to be the duration apply column.
+        colServiceLife = colApplyAllDuration
     End Enum
 
 

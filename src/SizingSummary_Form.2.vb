@@ -174,7 +174,7 @@ Partial Friend Class SizingSummary_Form
                                     ' more than one configuration get a second lookup. That lookup
                                     ' appends its current configuration text after a space, so a
                                     ' pump costed per configuration is still found.
-                                    If .JctType = ConstantsDeclarations.JctTypeEnum.jctPump Then
+                                    If .JctType = JunctionTypeEnum.PUMP Then
                                         If .JPump.NumConfigs > 1 And .JPump.PumpType = ConstantsDeclarations.PumpEnum.pumpTypeFP Then
                                             KeyString &= " " & CommonStrings.BuildPumpConfigReferToText(.JPump.PumpConfig(.JPump.CurrentConfig))
                                             If ComponentData.JctCostDatabase.DoesCostForObjectExist(KeyString, ComponentData.DatabaseObj(DBIndex).Description, ComponentData.objtypesEnum.objtypeBoth) Then
@@ -275,7 +275,7 @@ Partial Friend Class SizingSummary_Form
                                         'kbase item exists for junction
                                         TwoTreeNode = True
                                     Else
-                                        If .JctType = ConstantsDeclarations.JctTypeEnum.jctPump Then
+                                        If .JctType = JunctionTypeEnum.PUMP Then
                                             If .JPump.NumConfigs > 1 And .JPump.PumpType = ConstantsDeclarations.PumpEnum.pumpTypeFP Then
                                                 ' The junction key is extended in place, so the
                                                 ' configuration lookup is tried only after the plain
@@ -290,8 +290,8 @@ Partial Friend Class SizingSummary_Form
                                     End If
 
                                     Select Case .JctType
-                                        Case ConstantsDeclarations.JctTypeEnum.jctPump : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, JctIndx, True)
-                                        Case ConstantsDeclarations.JctTypeEnum.jctCV : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, JctIndx, True)
+                                        Case JunctionTypeEnum.PUMP : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, JctIndx, True)
+                                        Case JunctionTypeEnum.CONTROL_VALVE : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, JctIndx, True)
                                         Case Else : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, JctIndx, True)
                                     End Select
 
@@ -318,8 +318,8 @@ Partial Friend Class SizingSummary_Form
                                 If .IsCostDBUsed(DBName, True) Then
                                     Key = SectionKey & "-j" & CommonStrings.ToSTR(JctIndx)
                                     Select Case .JctType
-                                        Case ConstantsDeclarations.JctTypeEnum.jctPump : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, JctIndx, True)
-                                        Case ConstantsDeclarations.JctTypeEnum.jctCV : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, JctIndx, True)
+                                        Case JunctionTypeEnum.PUMP : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, JctIndx, True)
+                                        Case JunctionTypeEnum.CONTROL_VALVE : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, JctIndx, True)
                                         Case Else : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, JctIndx, True)
                                     End Select
                                     TempNode = CommonControls.AddNodeToTreeView(TVW_CostDBs, SectionKey, Key, .NumberAndName(True, 1, False), 8, Nothing)
@@ -352,8 +352,8 @@ Partial Friend Class SizingSummary_Form
                                             Key = SectionKey & "-j" & CommonStrings.ToSTR(JctIndx)
 
                                             Select Case JctObj(JctIndx).JctType
-                                                Case ConstantsDeclarations.JctTypeEnum.jctPump : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, JctIndx, True)
-                                                Case ConstantsDeclarations.JctTypeEnum.jctCV : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, JctIndx, True)
+                                                Case JunctionTypeEnum.PUMP : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, JctIndx, True)
+                                                Case JunctionTypeEnum.CONTROL_VALVE : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, JctIndx, True)
                                                 Case Else : TagNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, JctIndx, True)
                                             End Select
                                             TempNode = CommonControls.AddNodeToTreeView(TVW_CostDBs, SectionKey, Key, JctObj(JctIndx).NumberAndName(True, 1, False), 8, Nothing)

@@ -42,7 +42,7 @@ Partial Friend Class SizingSummary_Form
             ' Pipes use the Pipe_Cls flag enum, while junctions below use the GlobalDeclarations
             ' enum, so the two Select blocks cannot share case values.
             Select Case PipeObj(idx).OptimizeFlag
-                Case Pipe_Cls.optlevelEnum.optlevelSize, Pipe_Cls.optlevelEnum.optlevelSizeAndCost
+                Case GlobalDeclarations.optlevelEnum.optlevelSize, GlobalDeclarations.optlevelEnum.optlevelSizeAndCost
                     ' A sized pipe with ZeroCostIfOptIsInitial of 0 always counts toward cost. Any
                     ' other value puts it under "Include in Cost if Size Changes".
                     If PipeObj(idx).ZeroCostIfOptIsInitial = 0 Then
@@ -58,7 +58,7 @@ Partial Friend Class SizingSummary_Form
                     End If
                 ' Both cost-only levels leave the pipe unsized but costed, so they share one
                 ' category.
-                Case Pipe_Cls.optlevelEnum.optlevelCostInObjective, Pipe_Cls.optlevelEnum.optlevelCostReportOnly
+                Case GlobalDeclarations.optlevelEnum.optlevelCostInObjective, GlobalDeclarations.optlevelEnum.optlevelCostReportOnly
                     Dim n As System.Windows.Forms.TreeNode = SizeIncludeInCost.Nodes.Add(PipeObj(idx).NumberAndName)
                     Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, pindex)
                     n.Tag = t

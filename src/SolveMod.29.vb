@@ -378,7 +378,7 @@ Partial Module SolveMod
                 ' Zero RSpray is excluded because it is a divisor in every spray term.
                 If SprayJctIsOpen(JctIndex, False) And (JctObj(JctIndex).JSpray.RSpray <> 0) Then
                     PressDiffSV = P_Exit(JctIndex) - JctObj(JctIndex).OutputPressureStag
-                    If SprayTypeJctIsOpen(JctIndex) And (JctObj(JctIndex).JSpray.RSpray <> 0) Then
+                    If SprayJctIsOpen(JctIndex) And (JctObj(JctIndex).JSpray.RSpray <> 0) Then
                         'not accounting for the fact that the spray may also be on a control tank limited )
                         If JctObj(JctIndex).JSpray.IsChoked = False Then
                             'the following adds the flow to the outlet side.  In the controls portion, the flow comes 

@@ -226,7 +226,7 @@ Partial Module SolveMod
                     Case Else
                         If .JctType = JctType.CheckValve And Not JctIsPDCV(JctIndex) Then
                             'only the PDCV opens forward, so must close forward by checking for negative flow
-                        ElseIf ReliefValveType(JctIndex) = CheckValveType.checkValveSpray And SprayTypeJctIsOpen(JctIndex) Then
+                        ElseIf ReliefValveType(JctIndex) = CheckValveType.checkValveSpray And SprayJctIsOpen(JctIndex) Then
                             'flow goes backward when spraying
                         Else
                             If NegFlowFound Then

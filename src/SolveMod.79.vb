@@ -417,7 +417,7 @@ Partial Module SolveMod
     End Sub
 
     ''' <summary>If the junction is open return true. Closed and off return false.</summary>
-    Private Function SprayJctIsOpen(ByVal JctIndex As Integer, Optional ByVal IgnoreJctClosedBy As Boolean = False) As Boolean
+    Friend Function SprayJctIsOpen(ByVal JctIndex As Integer, Optional ByVal IgnoreJctClosedBy As Boolean = False) As Boolean
 
         ' The junction counts as open unless one of the checks below closes it.
         SprayJctIsOpen = True

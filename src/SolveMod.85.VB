@@ -12,7 +12,7 @@ Partial Module SolveMod
         ControlValveStateChange = False
         PressureDeficit = 0
 
-        If GlobalDeclarations.JctObj(JctIndex).JctType <> GlobalDeclarations.ComponentType.ControlValve Then Exit Function
+        If GlobalDeclarations.JctObj(JctIndex).JctType <> JctType.ControlValve Then Exit Function
 
         Dim UpLegNum As Integer
         Dim DownLegNum As Integer
@@ -156,7 +156,7 @@ Partial Module SolveMod
 
 	Private Function SprayStateChange(ByRef JctIndex As Integer) As Boolean
 		SprayStateChange = False
-		If GlobalDeclarations.JctObj(JctIndex).JctType <> GlobalDeclarations.ComponentType.SprayNozzle Then Exit Function
+		If GlobalDeclarations.JctObj(JctIndex).JctType <> JctType.SprayNozzle Then Exit Function
 
 			With GlobalDeclarations.JctObj(JctIndex)
 				Dim OutPrsDiff As Double = GlobalDeclarations.JctObj(JctIndex).OutputPressureStag - .JSpray.ExitPressureSolver
@@ -182,7 +182,7 @@ Partial Module SolveMod
 
 		For RowIndex = 1 To GlobalDeclarations.MaxJctIndex 'check for on/off change in spray nozzles
 			i = JctIndexFromRow(RowIndex)
-			If GlobalDeclarations.JctObj(i).JctType <> GlobalDeclarations.ComponentType.SprayNozzle Then Continue For
+			If GlobalDeclarations.JctObj(i).JctType <> JctType.SprayNozzle Then Continue For
 
 			With GlobalDeclarations.JctObj(i)
 				PressureDiff = GlobalDeclarations.JctObj(i).OutputPressureStag - .JSpray.ExitPressureSolver
@@ -205,7 +205,7 @@ Partial Module SolveMod
 		For RowIndex = 1 To GlobalDeclarations.MaxJctIndex 'check for orifice discharge coefficient model
 
 			JctIndex = JctIndexFromRow(RowIndex)
-			If GlobalDeclarations.JctObj(JctIndex).JctType = GlobalDeclarations.ComponentType.Orifice Then
+			If GlobalDeclarations.JctObj(JctIndex).JctType = JctType.Orifice Then
 				With GlobalDeclarations.JctObj(JctIndex)
 					If .JOrifice.LossType = GlobalDeclarations.LossType.Tabular AndAlso .JOrifice.ExitType = GlobalDeclarations.ExitType.Tabular Then
                         CodeBase.GlobalDeclarations.MessageManager.addMessage(CodeBase.MessageMgr.messageTypeEnum.OrificeDischargeCoefficientModel, New List(Of String) From {.NumberAndName(True, 1, True)}, .Number, False)

@@ -306,7 +306,7 @@ Partial Class Spray_Form
     End Property
 
 
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements Junction_Mod.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements Junction_Mod.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             ' A new Label is returned on every read, so text assigned by shared routines for the
             ' upstream pipe never appears. The downstream property below behaves the same way.
@@ -380,7 +380,7 @@ Partial Class Spray_Form
             Return BTN_UpdateGraph
         End Get
     End Property
-    Public ReadOnly Property cFormJctObj() As JunctionCommon Implements Junction_Mod.iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj() As JunctionCommon Implements Junction_Mod.iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             ' Same object as iCommonJunctionTransientform_cFormJCTObj. Curve and transient
             ' routines work on one junction object, not separate copies.

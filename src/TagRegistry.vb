@@ -659,9 +659,9 @@ Friend Class TagRegistry
                 ' scenario manager's 1-based index.
                 For ScenNum As Integer = 0 To .NumScenarios - 1
                     If ScenNum = 0 Then
-                        s = "   (#" & ToSTR(ScenNum) & ") " & .TagNodeScenarios(ScenNum)
+                        s = "   (#" & ToSTR(ScenNum) & ") " & .ScenarioListItem(ScenNum)
                     Else
-                        s = s & ", (#" & ToSTR(ScenNum) & ") " & .TagNodeScenarios(ScenNum)
+                        s = s & ", (#" & ToSTR(ScenNum) & ") " & .ScenarioListItem(ScenNum)
                     End If
                 Next
                 If Not String.IsNullOrEmpty(s) Then

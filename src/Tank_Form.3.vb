@@ -153,7 +153,7 @@ Partial Class Tank_Form
         End Get
     End Property
 
-    Public ReadOnly Property cFormJCTObj As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj As JunctionCommon Implements iCommonJunctionTransientform.cFormJCTObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -331,7 +331,7 @@ Partial Class Tank_Form
     ''' Upstream returns Nothing while downstream, below, returns a new Label. Code that treats the
     ''' two connected-pipe labels alike needs a Nothing check on the upstream one only.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return Nothing
         End Get

@@ -160,7 +160,7 @@ Partial Class TeeWye_Form
     ''' This has no Implements clause, so code holding only the iCommonJunctionForm interface cannot
     ''' reach the junction object and must use the TeeWye_Form type.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj As JunctionCommon
+    Public ReadOnly Property cFormJCTObj As JunctionCommon Implements iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -338,7 +338,7 @@ Partial Class TeeWye_Form
     ''' Like cFormJCTObj this has no Implements clause and is reachable only through the form type.
     ''' It also returns a new Label on every read.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return New System.Windows.Forms.Label()
         End Get

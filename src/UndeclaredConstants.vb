@@ -47,11 +47,36 @@ Friend Module UndeclaredConstants
     Friend Const PosInflow As Integer = 0
     Friend Const PosOutflow As Integer = 1
 
+    ''' <summary>"Yes", "No", "N/A" and "Undefined" in the output language, as the model data columns show them.</summary>
+    Friend Function getYesText() As String
+        Return LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Yes")
+    End Function
+
+    Friend Function getNoText() As String
+        Return LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "No")
+    End Function
+
+    Friend Function getNATextNoInfo() As String
+        Return LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "N/A")
+    End Function
+
+    Friend Function getUndefinedText() As String
+        Return LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Undefined")
+    End Function
+
 End Module
 
 Partial Friend Module Optimization_Mod
 
     ''' <summary>Number of junction lists in the project (counted and reset by the optimisation dialogs).</summary>
     Friend NumberOfProjectJctLists As Integer
+
+End Module
+
+Partial Friend Module SolveMod
+
+    ''' <summary>Each pipe's standard and normal density (lbm/ft3), gathered by GetPipeOutputVars for standard and normal flow units and kept between calls.</summary>
+    Private STPOutputArray() As Double
+    Private NormOutputArray() As Double
 
 End Module

@@ -115,12 +115,6 @@ Friend Enum RemoteSensingLocationTypeConstants
     Outlet = 1
 End Enum
 
-''' <summary>Initial state of a relief valve. Numbers: guess.</summary>
-Friend Enum ValveStateConstants
-    Open = 0
-    Closed = 1
-End Enum
-
 ''' <summary>Kind of object a scenario tag register holds. Numbers: guess.</summary>
 Friend Enum RegisterTypeEnum
     Pipe = 0

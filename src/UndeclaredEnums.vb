@@ -1018,7 +1018,7 @@ End Enum
 ''' <summary>Used in RightsManagement_Mod.vb.</summary>
 Public Enum FileTypeEnum
     FileTypeDebug
-    FileTypeChempak
+    FileTypeChempak = 99 ' BuildFilePath RootPathType 99 = use PathObj(PathType)
 End Enum
 
 ''' <summary>Used in Pipe_Cls.6.vb.</summary>
@@ -1117,23 +1117,23 @@ End Enum
 
 ''' <summary>Used in OutputControl_Form.10.vb.</summary>
 Public Enum OutputTypeParamEnum
-    OTP_Pipe
-    OTP_Jct
-    OTP_SUM_COM
-    OTP_SUM_VAL
-    OTP_SUM_HEX
-    OTP_SUM_RES
-    OTP_Cost
-    OTP_PIPEHEATTRANS
-    OTP_TransPipe
-    OTP_TransJct
-    OTP_TRANSCOM
-    OTP_TRANSVALVE
-    OTP_TRANSHEX
-    OTP_TRANSRES
-    OTP_Slurry
-    OTP_TRANSSLURRY
-    OTP_OpitmizationSummary
+    OTP_Pipe = 2 ' = ComponentData.objtypesEnum: the tab key's number is read back by GetOutputType as objtypesEnum
+    OTP_Jct = 1
+    OTP_SUM_COM = 21
+    OTP_SUM_VAL = 23
+    OTP_SUM_HEX = 22
+    OTP_SUM_RES = 26
+    OTP_Cost = 24
+    OTP_PIPEHEATTRANS = 30
+    OTP_TransPipe = 31
+    OTP_TransJct = 32
+    OTP_TRANSCOM = 33
+    OTP_TRANSVALVE = 35
+    OTP_TRANSHEX = 34
+    OTP_TRANSRES = 36
+    OTP_Slurry = 27
+    OTP_TRANSSLURRY = 38
+    OTP_OpitmizationSummary = 12
 End Enum
 
 ''' <summary>Used in SolveMod.11.vb.</summary>
@@ -1337,10 +1337,10 @@ End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
 Public Enum dbGRDModifyDurEndCols
-    colDurStart
-    colDurationEndCol
-    colDurStartRB
-    colDurEndRB
+    colDurStart = 9 ' pipes-tab columns 7 Full, 8 Partial, 9 Start, 10 End (SizingCostDatabase_UC.4.vb)
+    colDurationEndCol = 10
+    colDurStartRB = 7
+    colDurEndRB = 8
 End Enum
 
 ''' <summary>Used in OptionsUnitItems_UC.vb, Pipe_Cls.25.vb.</summary>
@@ -1417,13 +1417,13 @@ End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
 Public Enum eGridHeatTransferRow
-    Insulation_1
-    Insulation_3
-    Header
-    Units
-    Wall
-    ExternalInsulation
-    Inner
+    Insulation_1 = 3 ' Header/Units are grid rows; the rest are compared with Row - 1 (Pipe_Form.15.vb: rows 2 inner, 3 wall, 4-6 insulation, 7 external)
+    Insulation_3 = 5
+    Header = 0
+    Units = 1
+    Wall = 2
+    ExternalInsulation = 6
+    Inner = 1
 End Enum
 
 ''' <summary>Used in Workspace_Layers_Module.2.vb, Workspace_Layers_Module.4.vb.</summary>
@@ -1454,21 +1454,21 @@ End Enum
 
 ''' <summary>Used in CommonFiles.vb, Fluid_Mod.vb, MDI_Form.11.vb and 3 more.</summary>
 Public Enum PathEnum
-    Logs
-    PrimaryProjectPath
-    PathChempak
+    Logs = 15 ' PathObj indexes as FileIO_Mod.7.vb sets them up (= pathtypeEnum, FileIO_Mod.22.vb)
+    PrimaryProjectPath = 9
+    PathChempak = 9
     PathDebug
-    UserDataMainPath
-    NetworkAvailDBFilePath
-    UserDataAvailPath
-    DefaultInternalDBPath
-    INIPath
-    CustomToolbarPath
-    OldINIFilePath
-    OldUserDataPath
+    UserDataMainPath = 1
+    NetworkAvailDBFilePath = 2
+    UserDataAvailPath = 3
+    DefaultInternalDBPath = 4
+    INIPath = 5
+    CustomToolbarPath = 6
+    OldINIFilePath = 11
+    OldUserDataPath = 16
     ADBExeConfigPath
     FathomDirectory
-    COMMON_STARTUP
+    COMMON_STARTUP = 12
     SOLUTION_PARAMETRIC
 End Enum
 
@@ -1503,8 +1503,8 @@ End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
 Public Enum dbGRDModifyMultRangeCols
-    colMultMin
-    colMultMax
+    colMultMin = 2 ' pipes-tab multiplier columns 2-5 (SizingCostDatabase_UC.4.vb)
+    colMultMax = 5
 End Enum
 
 ''' <summary>Used in EPANetFile.3.vb, Pump.6.vb, Solver3.vb.</summary>
@@ -1541,19 +1541,19 @@ End Enum
 
 ''' <summary>Used in ExcelExportManager_Form.3.vb.</summary>
 Public Enum ExportAssociationGridColumnEnum
-    ExportType
-    SourceDestinationType
-    ObjectLookup
-    ObjectParam
-    Units
-    Sheet
-    ShowDataFormulaExample
-    ApplyToExport
-    StartingCell
-    EndingCell
-    Header
-    HeaderUnits
-    AddComments
+    ExportType = 2 ' grid columns as ExcelExportManager_Form.12.vb fills them (Cols = 14)
+    SourceDestinationType = 3
+    ObjectLookup = 4
+    ObjectParam = 5
+    Units = 6
+    Sheet = 7
+    ShowDataFormulaExample = 13
+    ApplyToExport = 1
+    StartingCell = 8
+    EndingCell = 9
+    Header = 10
+    HeaderUnits = 11
+    AddComments = 12
 End Enum
 
 ''' <summary>Used in JunctionCommon.2.vb.</summary>
@@ -1748,22 +1748,22 @@ End Enum
 
 ''' <summary>Used in ControlValve_Form.5.vb, Graphics.6.vb, SolveMod.67.vb.</summary>
 Public Enum JunctionEnum
-    jctPump
-    jctValve
-    jctPipeAccess
-    jctPilotCntlValve
-    jctCheckValve
-    jctVSDValve
-    jctPSV
-    jctHeatExchanger
-    jctTank
-    JctTypeRoe
-    JctTypeSpray
-    JctTypePump
-    JctTypeBackPressureValve
-    JctTypePressureBreaker
-    JctTypeReliefValve
-    jctControlValve
+    jctPump = 17 ' compared with JctObj().JctType: JunctionTypeEnum numbers; -1 = no such junction type here
+    jctValve = 8
+    jctPipeAccess = -1
+    jctPilotCntlValve = -1
+    jctCheckValve = 10
+    jctVSDValve = -1
+    jctPSV = -1
+    jctHeatExchanger = 15
+    jctTank = 2
+    JctTypeRoe = -1
+    JctTypeSpray = 16
+    JctTypePump = 17
+    JctTypeBackPressureValve = -1
+    JctTypePressureBreaker = -1
+    JctTypeReliefValve = 21
+    jctControlValve = 9
 End Enum
 
 ''' <summary>Used in DBManager_Form.5.vb.</summary>
@@ -1798,12 +1798,12 @@ End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
 Public Enum eGridHeatTransferCol
-    Thickness
-    ConductivityHeatTransferCoef
-    QDot
-    Applies
-    DataSource
-    HTArea
+    Thickness = 4 ' GRD_HeatTransfer columns as Pipe_Form.15.vb sets their headers
+    ConductivityHeatTransferCoef = 3
+    QDot = 6
+    Applies = 1
+    DataSource = 2
+    HTArea = 5
 End Enum
 
 ''' <summary>Used in ScenarioManager.6.vb.</summary>
@@ -2127,14 +2127,14 @@ End Enum
 
 ''' <summary>Used in FileIO_Mod.21.vb.</summary>
 Public Enum CrmDataType
-    jctPump
-    jctCtlValveLiq
-    jctControlValveGas
-    jctControlValveTwoPhase
-    jctControlValveFullFlareTitan
-    jctControlValveHoneywell
-    jctHeatXgr
-    jctTank
+    jctPump = 17 ' compared with JctObj().JctType: JunctionTypeEnum numbers (one control valve type, 9)
+    jctCtlValveLiq = 9
+    jctControlValveGas = 9
+    jctControlValveTwoPhase = 9
+    jctControlValveFullFlareTitan = 9
+    jctControlValveHoneywell = 9
+    jctHeatXgr = 15
+    jctTank = 2
 End Enum
 
 ''' <summary>Used in ReliefValve.2.vb.</summary>
@@ -3317,8 +3317,8 @@ End Enum
 
 ''' <summary>Used in FileIO_Mod.7.vb.</summary>
 Public Enum FileSearchIndexEnum
-    index8LocalAppData
-    index1AppPath
+    index8LocalAppData = 8 ' BuildFilePath RootPathType: 1 EXE directory, 8 application settings (CommonFiles.vb)
+    index1AppPath = 1
 End Enum
 
 ''' <summary>Used in Output_Mod.3.vb.</summary>
@@ -3357,9 +3357,9 @@ End Enum
 
 ''' <summary>Used in MDI_Form.6.vb.</summary>
 Public Enum CheckListConstants
-    CL_FluidProperties
-    CL_ProjectSettings
-    CL_TransientControls
+    CL_FluidProperties = 2 ' = ChecklistEnum.checkListSystemProperties (CheckList_Status index)
+    CL_ProjectSettings = 3 ' = checkListDefinePipesJcts: set from Workspace_Mod.CheckAllDefined
+    CL_TransientControls = 5 ' = checkListTransientControl
 End Enum
 
 ''' <summary>Used in Pump.5.vb.</summary>
@@ -3953,10 +3953,10 @@ End Enum
 
 ''' <summary>Used in FileIO_Mod.2.vb.</summary>
 Public Enum TypeOfApp_Enum
-    Fathom
-    Aro
-    Impact
-    Triad
+    Fathom = 1 ' Select Case GetAppNumber(): = GlobalDeclarations.appNumbers (Triad by .Recv-XTR = appNumberXStream)
+    Aro = 6
+    Impact = 9
+    Triad = 20
 End Enum
 
 ''' <summary>Used in Pump.14.vb.</summary>
@@ -4892,8 +4892,8 @@ End Enum
 
 ''' <summary>Used in HeatExchanger_Form.3.vb, Junction_Mod.9.vb.</summary>
 Public Enum JunctionTypesEnum
-    jcttyp_Valve
-    jcHeatExchanger
+    jcttyp_Valve = 8 ' junction types (JunctionTypeEnum.VALVE, HEAT_EXCH)
+    jcHeatExchanger = 15
 End Enum
 
 ''' <summary>Used in SolveMod.27.vb.</summary>
@@ -4979,7 +4979,7 @@ End Enum
 
 ''' <summary>Used in CheckValve_Form.7.vb, DBManage_Material_Form.5.vb.</summary>
 Public Enum FormTypeEnum
-    eForm_CheckValve
+    eForm_CheckValve = 10 ' junction type JunctionTypeEnum.CHECK_VALVE, as LoadJctsIntoCombo expects
     FORM_CXTC
 End Enum
 
@@ -5289,8 +5289,8 @@ End Enum
 
 ''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
 Public Enum fgrPipeJunctionRow
-    fgrFirstDataRow
-    fgrFixedRow
+    fgrFirstDataRow = 1 ' GRD_PipeData: row 0 is the header, data from row 1
+    fgrFixedRow = 0
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
@@ -5932,8 +5932,8 @@ End Enum
 
 ''' <summary>Used in FileIO_Mod.21.vb.</summary>
 Public Enum CurrentPathTypeEnum
-    ChempakFileLoc
-    CurrentPath
+    ChempakFileLoc = 9 ' PathObj(9) = Chempak data path (FileIO_Mod.7.vb); FindPathToFile StartingIndex normally 1
+    CurrentPath = 1
 End Enum
 
 ''' <summary>Used in Spray.7.vb.</summary>
@@ -5984,19 +5984,19 @@ End Enum
 
 ''' <summary>Used in Pipe_Form.4.vb.</summary>
 Public Enum CondApproxIndex
-    pipeConduct
+    pipeConduct = 1 ' material curve-fit index 1 = conductivity
 End Enum
 
 ''' <summary>Used in Workspace_Mod.11.vb.</summary>
 Public Enum CompTypes
-    cJPUMP
+    cJPUMP = 17 ' compared with .JctType, then reads .JPump: JunctionTypeEnum.PUMP
 End Enum
 
 ''' <summary>Used in Spray_Form.7.vb.</summary>
 Public Enum ColNo
-    K_Value_Pipe
-    DiameterPipe
-    PipeInletHeight
+    K_Value_Pipe = 3 ' GRD_PipeData: 0 pipe, 1 dir. (read-only), 2 K in, 3 K out (Spray_Form.6.vb); 4 = designer's fifth column
+    DiameterPipe = 2
+    PipeInletHeight = 4
 End Enum
 
 ''' <summary>Used in SolveMod.57.vb.</summary>
@@ -6142,12 +6142,12 @@ End Enum
 
 ''' <summary>Used in Dialog_Mod.10.vb, Dialog_Mod.6.vb, FileIO_Mod.19.vb and 2 more.</summary>
 Public Enum demotypeEnum
-    Demo1
-    noDemo
-    demoNone
+    Demo1 = 1 ' DemoType 0 = not a demo (AutoSave.vb, FileIO_Mod.17.vb)
+    noDemo = 0
+    demoNone = 0
     arrowDemoType
     arrowAcedDemoType
-    DemoType_None
+    DemoType_None = 0
 End Enum
 
 ''' <summary>Used in CheckValve.10.vb, SolveMod.15.vb.</summary>
@@ -6270,10 +6270,10 @@ End Enum
 
 ''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
 Public Enum fgrPipeJunctionCol
-    colAllPipes
-    colInKValue
-    colOutKValue
-    colElevation
+    colAllPipes = 0 ' GRD_PipeData columns: 0 Pipe, 1 Dir., 2 K in, 3 K out (AssignedPressure_Form.5.vb); 4 = designer's fifth column
+    colInKValue = 2
+    colOutKValue = 3
+    colElevation = 4
 End Enum
 
 ''' <summary>Used in Group_Cls.vb.</summary>

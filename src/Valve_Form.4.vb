@@ -324,7 +324,7 @@ Partial Friend Class Valve_Form
     ''' optimization interface. Both use one field, so a set through iSpecWinOptimization changes
     ''' what this getter returns.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get
@@ -405,7 +405,7 @@ Partial Friend Class Valve_Form
     ''' This is the same junction object the transient interface returns. Replacing FormJctObj on
     ''' the form changes what both interfaces see.
     ''' </summary>
-    Public ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return MyClass.FormJctObj
         End Get

@@ -293,7 +293,7 @@ Partial Friend Class Venturi_Form
     ''' Shared helpers reach this label through the private iSpecWinOptimization member below, which
     ''' also allows it to be replaced.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get
@@ -362,7 +362,7 @@ Partial Friend Class Venturi_Form
         End Get
     End Property
 
-    Public ReadOnly Property cFormJctObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj() As JunctionCommon Implements iSpecWinCurveData.cFormJctObj, iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

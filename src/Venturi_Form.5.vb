@@ -587,7 +587,7 @@ Partial Friend Class Venturi_Form
 			If IsAutomatedSizingUsedAny() Then
 				JctConstraints.LoadConstraintList(LST_Constraints, FormJctObj.JctType)
 				For I = 1 To .NumConstraints
-					ItemIndex = Find_ListBox_ListIndex(LST_Constraints, .Constraint(I), False, False)
+					ItemIndex = Find_ListBox_ListIndex(LST_Constraints, .ConstraintName(I), False, False)
 					If ItemIndex >= 0 Then LST_Constraints.SetItemChecked(ItemIndex, True)
 				Next 
 				BTN_SelectConstraint_All.Enabled = CBool((LST_Constraints.RENVEVIAList.Count > 0))

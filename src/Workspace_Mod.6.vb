@@ -380,7 +380,7 @@ Partial Module Workspace_Mod
                     ' with no matching pasted data set becomes "None".
                     For RawJctIndex As Integer = JctIndex + 1 To MaxJctIndex
                         With JctObj(RawJctIndex)
-                            If .JctType = JunctionCommon.JunctionTypeEnum.Pump Then
+                            If .JctType = GlobalDeclarations.JunctionTypeEnum.PUMP Then
                                 With .JPump
                                     NumFilesInGroup = .NumConfigs
                                     For k = 1 To NumFilesInGroup

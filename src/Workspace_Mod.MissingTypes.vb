@@ -3,10 +3,6 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module Workspace_Mod
-    ''' <summary>Used in ScenarioMgr_UC.vb.</summary>
-    Public Enum SaveStatusEnum
-        SaveOccuredandlockcreated
-    End Enum
     ''' <summary>Used in Pump_Form.19.vb.</summary>
     Public Enum slurry
         none

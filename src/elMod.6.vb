@@ -454,7 +454,7 @@ Partial Module elMod
                             Return False
                         End If
                     Else
-                        ReturnMessages.Add(CodeBase.PassiveLibrary.ShaferPassive.LicenseStatus.PROD_PRODEXPIRED.ToString)
+                        ReturnMessages.Add(CodeBase.ShaferPassive.LicenseStatus.PROD_PRODEXPIRED.ToString)
                         Return False
                     End If
                 End If
@@ -466,7 +466,7 @@ Partial Module elMod
             ' Any unexpected error closes the passive library and clears the trial folder's files.
             ' Errors from the deletion are ignored.
             ReturnMessages.Add("Error: " & ex.Message & vbCrLf)
-            CodeBase.PassiveLibrary.ShaferPassive.PSLLibClose()
+            CodeBase.ShaferPassive.PSLLibClose()
             Try
                 Kill(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\AFTTrial\*.*")
             Catch exx As Exception

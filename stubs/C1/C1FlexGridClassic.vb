@@ -436,15 +436,16 @@ Namespace C1.Win.C1FlexGrid.Classic
             Return -1
         End Function
 
-        ''' <summary>Adds a row whose cells take the tab-separated parts of item; index -1 adds it at the end.</summary>
-        Public Sub AddItem(item As String, Optional index As Integer = -1)
+        ''' <summary>Adds a row whose cells take the tab-separated parts of item (index -1 adds it at the end) and returns it.</summary>
+        Public Function AddItem(item As String, Optional index As Integer = -1) As Row
             Dim r = If(index < 0 OrElse index > RowList.Count, RowList.Count, index)
             InsertRow(r)
             Dim parts = If(item, "").Split(CChar(vbTab))
             For c = 0 To Math.Min(parts.Length, ColList.Count) - 1
                 If parts(c) <> "" Then CellAt(r, c, True).Value = parts(c)
             Next
-        End Sub
+            Return RowList(r)
+        End Function
 
         ''' <summary>Removes a row; -1 removes the cursor row.</summary>
         Public Sub RemoveItem(Optional row As Integer = -1)

@@ -241,6 +241,10 @@ Namespace C1.Win.C1FlexGrid
         Public r2 As Integer
         Public c2 As Integer
 
+        ''' <summary>An empty range of no grid, as the program declares one before asking a grid for its range.</summary>
+        Public Sub New()
+        End Sub
+
         Friend Sub New(grid As C1FlexGridBase, row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer)
             _grid = grid
             r1 = row1
