@@ -145,8 +145,8 @@ err_heading:
         ' Set the number of rows on the data input grid = number of data values
         ' First, stop if the grid size is not smaller than the data set size
         If CurrRows >= CurrRowVal Then
-            ' The grid is never shrunk here, and every path returns v.CUR.Yes.
-            Return v.CUR.Yes
+            ' The grid is never shrunk here, and every path returns True.
+            Return True
         End If
 
         Grid1.Rows = CurrRowVal
@@ -175,7 +175,7 @@ err_heading:
         ' reset the max data points in tables on the model
         ParameterData.MaxDataPointsInTablesThisModel = CurrRowVal - NumHeaderRows
 
-        Return v.CUR.Yes
+        Return True
     End Function
 #Region "******************************************************************************* COMBO BOX and LIST BOX UTILITY ROUTINES  ************************************************************************************"
 
@@ -236,9 +236,9 @@ err_heading:
         'Attempt set the new combo index value
         If ComboTempIndex >= 0 Then
             Combo.SelectedIndex = ComboTempIndex
-            Return v.CUR.Yes
+            Return True
         Else
-            Return v.CUR.No
+            Return False
         End If
 
     End Function
@@ -262,19 +262,19 @@ err_heading:
         'Attempt set the new combo index value
         If FoundComboIndex >= 0 Then
             Combo.SelectedIndex = FoundComboIndex
-            Return v.CUR.Yes
+            Return True
         Else
             ' This is the result when the unit family has no inactive unit with exactly this name.
-            Change_ComboBox_ListIndex = v.CUR.No
+            Change_ComboBox_ListIndex = False
             If Combo.UnitFamily Is Nothing Then
-                Change_ComboBox_ListIndex = v.CUR.No
+                Change_ComboBox_ListIndex = False
                 Exit Function
             End If
             With Combo.UnitFamily
                 For i As Integer = 1 To .NumUnits
                     ' This compares the untrimmed argument, while the search above trimmed its own
                     ' copy. Unit indexes run from 1 to NumUnits.
-                    If .UnitType(i).Name = ComboBox_Text And .UnitType(i).Status = v.UnitStatusType.Inactive Then
+                    If .UnitType(i).Name = ComboBox_Text And .UnitType(i).Status = unitstatusEnum.unitstatusInactive Then
                         ErrorProvider.Icon = System.Drawing.Icon.FromHandle(My.Resources.aft16_warning_blueTriangle.GetHicon)
                         ' A negative padding draws the icon over the right side of the combo
                         ' instead of beside it.
@@ -288,7 +288,7 @@ err_heading:
                         FoundComboIndex = Find_ComboBox_ListIndex(Combo, ComboBox_Text, PartialMatch, STDPartialMatch)
                         Combo.SelectedIndex = FoundComboIndex
 
-                        Return v.CUR.Yes
+                        Return True
                     End If
                 Next
             End With
@@ -312,9 +312,9 @@ err_heading:
         'Attempt set the new list index value
         If FoundListIndex >= 0 Then
             List1.SelectedIndex = FoundListIndex
-            Return v.CUR.Yes
+            Return True
         Else
-            Return v.CUR.No
+            Return False
         End If
 
     End Function

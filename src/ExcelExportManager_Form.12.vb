@@ -283,7 +283,7 @@ Partial Friend Class ExcelExportManager_Form
                     'Col 4 Object
                     Dim GSCGoalUiid As Integer
                     Dim ObjectStringTemp As String
-                    If ExcelExportItem.ExportType = ExcelExportManager.ExportTypeEnum.Graph Then
+                    If ExcelExportItem.ExportType = ExcelExportManager.ExportTypeEnum.grdExportTypeGraph Then
                         GRD_ExportObjs.TextMatrix(NewRow, 4) = GetObjectFromKey(ExcelExportItem.ExportType, ExcelExportItem.SourceObjectType, ExcelExportItem.ObjectTag, ExcelExportItem.GraphListName)
                         ' Graph rows store the position of the shown text in ListOfGraphItems as
                         ' the key. List.IndexOf gives -1 when the name is not in the list.
@@ -365,7 +365,7 @@ Partial Friend Class ExcelExportManager_Form
                     'Here the grid is only 4 columns wide for All Solutions Export
 
                     'Col 10,11,12 & 13
-                    If ExcelExportItem.ExportType <> ExcelExportManager.ExportTypeEnum.AllSolutions Then
+                    If ExcelExportItem.ExportType <> ExcelExportManager.ExportTypeEnum.grdExportTypeOther Then
                         'Exclude the Header 
                         If ExcelExportItem.ExcelHeader = True Then
                             GRD_ExportObjs.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, NewRow, 10) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked

@@ -309,7 +309,7 @@ Partial Friend Class ExcelExportManager_Form
                     Select Case GetGridCellDataInteger(GRD_ExportObjs, e.Row, ExportAssociationGridColumnEnum.ExportType)
                         ' For pump curves, the object list comes from the graph items of the
                         ' chosen source, not from the source's objects.
-                        Case ExcelExportManager.ExportTypeEnum.PumpCurve
+                        Case ExcelExportManager.ExportTypeEnum.grdExportTypeGraph
                             ' special treatment for pumps
                             CMB_ComponentEditor.Items.AddRange(BuildComboListGraphListItems(GetGridCellDataInteger(GRD_ExportObjs, e.Row, ExportAssociationGridColumnEnum.SourceDestinationType)).Split("|"))
                         Case Else
@@ -321,7 +321,7 @@ Partial Friend Class ExcelExportManager_Form
                     Select Case GetGridCellDataInteger(GRD_ExportObjs, e.Row, ExportAssociationGridColumnEnum.ExportType)
                         ' Pump curve rows take every parameter and have no units. The cell text is
                         ' written directly, and the editor list stays empty after the Clear above.
-                        Case ExcelExportManager.ExportTypeEnum.PumpCurve
+                        Case ExcelExportManager.ExportTypeEnum.grdExportTypeGraph
                             GRD_ExportObjs.TextMatrix(e.Row, ExportAssociationGridColumnEnum.ObjectParam) = ExcelExportManager.ALL_STRING
                         Case Else
                             ObjIndex = GetGridCellDataInteger(GRD_ExportObjs, e.Row, ExportAssociationGridColumnEnum.SourceDestinationType)
@@ -329,7 +329,7 @@ Partial Friend Class ExcelExportManager_Form
                     End Select
                 Case ExportAssociationGridColumnEnum.Units
                     Select Case GetGridCellDataInteger(GRD_ExportObjs, e.Row, ExportAssociationGridColumnEnum.ExportType)
-                        Case ExcelExportManager.ExportTypeEnum.PumpCurve
+                        Case ExcelExportManager.ExportTypeEnum.grdExportTypeGraph
                             GRD_ExportObjs.TextMatrix(e.Row, ExportAssociationGridColumnEnum.Units) = ExcelExportManager.NA_STRING
                         Case Else
                             ObjIndex = GetGridCellDataInteger(GRD_ExportObjs, e.Row, ExportAssociationGridColumnEnum.SourceDestinationType)

@@ -814,7 +814,7 @@ Friend Class GSCGoal
                                 ErrorText = ErrorText & " This type of goal only works with pressure control valves."
                             End If
                         Case 2, 3   'input delta P or delta H instead
-                            If (.ValveType = GlobalDeclarations.PMCV Or .ValveType = GlobalDeclarations.PBV) And JctObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_NONE Then
+                            If (.ValveType = GlobalDeclarations.PRV Or .ValveType = GlobalDeclarations.PSV) And JctObj(ObjectIndex).SpecialCondition = SpecCondEnum.SPECIAL_NONE Then
                                 IsValid = False
                                 ErrorText = "has a goal for pressure/head while the valve itself is a pressure control valve."
                                 ErrorText = ErrorText & " This type of goal only works with pressure drop or flow control valves."
@@ -856,7 +856,7 @@ Friend Class GSCGoal
             Case 3
                 'nothing for these
 
-            Case ecHeatExchanger
+            Case JunctionTypeEnum.HEAT_EXCH
                 With JctObj(ObjectIndex).JHeatExch
                     Select Case ParameterType
                         Case 0   'heat rate
@@ -911,7 +911,7 @@ Friend Class GSCGoal
             Case 4
                 'nothing
 
-            Case ecPump
+            Case JunctionTypeEnum.PUMP
                 With JctObj(ObjectIndex).JPump
                     Select Case ParameterType
                         Case 0, 1   'flow
@@ -957,7 +957,7 @@ Friend Class GSCGoal
             Case 2
                 'nothing
 
-            Case GlobalDeclarations.ecSpray
+            Case JunctionTypeEnum.SPRAY
                 With JctObj(ObjectIndex).JSpray
                     Select Case ParameterType
                         Case 0, 1   'flow
@@ -970,7 +970,7 @@ Friend Class GSCGoal
                     End Select
                 End With
 
-            Case ecTeeWye
+            Case JunctionTypeEnum.TEE_AND_WYE
                 With JctObj(ObjectIndex).JTeeWye
                     Select Case ParameterType
                         Case 0 To 3
@@ -1161,19 +1161,19 @@ Friend Class GSCGoal
                     Else
                         Call GetValveSumOutputVars(1, ItemNumbers, JctOutputValues, Math.Abs(OutParam), "", 1, False, -1, UseOutputFile)
                     End If
-                Case ecPump
+                Case JunctionTypeEnum.PUMP
                     If SolveGoalInUserUnits Then
                         Call GetPumpSumOutputVars(1, ItemNumbers, JctOutputValues, Math.Abs(OutParam), GoalValueUnits, 1, True, True, -1, UseOutputFile)
                     Else
                         Call GetPumpSumOutputVars(1, ItemNumbers, JctOutputValues, Math.Abs(OutParam), "", 1, True, False, -1, UseOutputFile)
                     End If
-                Case ecHeatExchanger
+                Case JunctionTypeEnum.HEAT_EXCH
                     If SolveGoalInUserUnits Then
                         Call GetHexSumOutputVars(1, ItemNumbers, JctOutputValues, Math.Abs(OutParam), GoalValueUnits, 1, True, -1, UseOutputFile)
                     Else
                         Call GetHexSumOutputVars(1, ItemNumbers, JctOutputValues, Math.Abs(OutParam), "", 1, False, -1, UseOutputFile)
                     End If
-                Case Tank
+                Case JunctionTypeEnum.TANK
                     If SolveGoalInUserUnits Then
                         Call GetTankSumOutputVars(1, ItemNumbers, JctOutputValues, Math.Abs(OutParam), GoalValueUnits, 1, True, -1, UseOutputFile)
                     Else

@@ -15,6 +15,8 @@ Partial Module Optimization_Mod
     Friend CVLists() As CVListData
     Friend NumberOfProjectPumpLists As Integer
     Friend PumpLists() As PumpListData
+    Friend NumberOfProjectJctLists As Integer
+    Friend JctLists() As JctListData
 
 
     ''' <summary>

@@ -6,6 +6,9 @@ Partial Module Optimization_Mod
     Private ConstraintValue_Base0() As Double
     Private WK_Base0() As Double
     Private IWK_Base0() As Integer
+    Private GSAV_Base0() As Double
+    Private DISCRT_Base0() As Double
+    Private IDISCR_Base0() As Integer
 
     ''' <summary>
     ''' With ToBase0, copies elements 1 to Count of the one-based array into elements 0 to

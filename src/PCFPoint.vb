@@ -36,16 +36,14 @@ Class PCFPoint
         Z = zVal
         NominalDiameter = nominalDia
         DisplayInfo = text
+        Elevation = zVal
     End Sub
 
     ''' <summary>
-    ''' PCF coordinates have Z up, so the elevation is Z.
+    ''' PCF coordinates have Z up, so the elevation starts as Z; the pipe layout may set it from
+    ''' another axis.
     ''' </summary>
-    Friend ReadOnly Property Elevation As Single
-        Get
-            Return Z
-        End Get
-    End Property
+    Friend Property Elevation As Single
 
     ''' <summary>
     ''' A new point with the same coordinates, bore, text and 2D position under a new name.
@@ -53,6 +51,7 @@ Class PCFPoint
     Friend Function Copy(ByVal newName As String) As PCFPoint
         Dim p As New PCFPoint(newName, X, Y, Z, NominalDiameter, DisplayInfo)
         p.pointCartesian = pointCartesian
+        p.Elevation = Elevation
         p.DoNotUseAsSegment = DoNotUseAsSegment
         Return p
     End Function

@@ -24,4 +24,56 @@ Partial Class Pump
         pressureDPGage
         pressureInletStagnationPressureRatio
     End Enum
+    ''' <summary>Used in Pump_Form.5.vb. Names for GlobalDeclarations.PumpTransientModelEnum (the
+    ''' stored TransientModel); None, Trip, Startup and four-quadrant without transient follow the
+    ''' names, the XY (speed-vs-time data) models are a guess.</summary>
+    Public Enum TransientModelEnum
+        None_Model = GlobalDeclarations.PumpTransientModelEnum.PumpTransientModelNone
+        XY_Model = GlobalDeclarations.PumpTransientModelEnum.PumpTransientModelNoInertia
+        Main_Startup_Model = GlobalDeclarations.PumpTransientModelEnum.PumpTransientModelStartInertiaNoBackflow
+        Main_Trip_Model = GlobalDeclarations.PumpTransientModelEnum.PumpTransientModelTripInertiaNoBackflow
+        Four_Q_None_Model = GlobalDeclarations.PumpTransientModelEnum.PumpTransientModelFourQuadNoTransient
+        Four_Q_XY_Model = GlobalDeclarations.PumpTransientModelEnum.PumpTransientModelStartFourQuadKnownSpeed
+        Four_Q_Startup_Model = GlobalDeclarations.PumpTransientModelEnum.PumpTransientModelStartFourQuadKnownTorque
+        Four_Q_Trip_Model = GlobalDeclarations.PumpTransientModelEnum.PumpTransientModelTripInertiaFourQuad
+    End Enum
+    ''' <summary>Used in Pump_Form.11.vb.</summary>
+    Public Enum ControlTypes
+        iNone
+    End Enum
+    ''' <summary>Used in Pump_Form.11.vb.</summary>
+    Public Enum DerateTypes
+        iNone
+        iUserSpecValue
+    End Enum
+    ''' <summary>Used in Pump_Form.11.vb.</summary>
+    Public Enum FricTypes
+        iNoLosses
+        iUserSpecValue
+    End Enum
+    ''' <summary>Used in Pump_Form.11.vb.</summary>
+    Public Enum MaxEfficiencyTypes
+        iMinimum
+    End Enum
+    ''' <summary>Used in Pump_Form.11.vb.</summary>
+    Public Enum NumPumpsTypes
+        iNoPumps
+    End Enum
+    ''' <summary>Used in Pump_Form.5.vb.</summary>
+    Public Enum ParameterEnum
+        CostFunction
+    End Enum
+    ''' <summary>Used in Pump_Form.5.vb.</summary>
+    Public Enum EventLocationEnum
+        NoLocation
+        Time_Location
+    End Enum
+    ''' <summary>Used in Pump_Form.5.vb.</summary>
+    Public Enum EventJunctionEnum
+        NoJunction
+    End Enum
+    ''' <summary>Used in Pump_Form.5.vb.</summary>
+    Public Enum SpecialTransitionEnum
+        [Nothing]
+    End Enum
 End Class

@@ -17,7 +17,7 @@ Partial Module SOLVMOD2
     ''' On entry LimitPipe 0 walks the whole leg, a positive pipe index starts at the junction
     ''' that pipe's flow leaves by, and a negative pipe index calculates only that pipe.
     ''' UpdateIssuingJctEnergy also sets the stagnation temperature and enthalpy of the junction
-    ''' each pipe issues into (boundary junctions excepted); junction pressures inside the leg are
+    ''' each pipe issues into (junctions that set a leg pressure excepted); junction pressures inside the leg are
     ''' always set. The leg's end junction pressure is left to the caller.
     ''' </summary>
     Friend Sub LegCalcKnownMdot(ByRef Leg As Integer, ByVal mdot As Double, ByRef PoOut As Double, ByRef ChokeFlag As Boolean,
@@ -96,7 +96,6 @@ Partial Module SOLVMOD2
             If InEnd = 1 Then MdotPipe = Abs(mdot) Else MdotPipe = -Abs(mdot)
 
             With PipeObj(Pipe)
-                .OutputFlowPipe = MdotPipe
                 ' Starting guesses for the inlet state are the pipe's last results at that end.
                 T1 = .OutputTemperatureStatic(InEnd)
                 P1 = .OutputPressureStatic(InEnd)
@@ -174,7 +173,6 @@ Partial Module SOLVMOD2
             GetProps_Cp_Gamma_Z_ASonic(Pipe, T2, P2, CP1, GAMMA2, Z2, ASonic)
             If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
             StorePipeEndResults(Pipe, OutEnd, Po_2, To_2, Ho_2, M2, T2, P2, Z2, GAMMA2, ASonic)
-            PipeObj(Pipe).PipeDP_Hydro = DPHydro
 
             If M2 >= MaxMach Then
                 ChokeFlag = True
@@ -184,10 +182,10 @@ Partial Module SOLVMOD2
             End If
 
             ' The junction the pipe issues into: inside the leg it takes the pipe outlet pressure;
-            ' its energy is set when asked for, boundary junctions excepted.
+            ' its energy is set when asked for, junctions that set a leg pressure excepted.
             If Pos <> LastPos Or SinglePipe > 0 Then
                 If Pos <> LastPos Then JctObj(NextJct).OutputPressureStag = Po_2
-                If UpdateIssuingJctEnergy And Not IsSourceJctStagnation(NextJct) Then
+                If UpdateIssuingJctEnergy And Not JctCanSetLegPressure(Leg, NextJct) Then
                     JctObj(NextJct).OutputTemperatureStag = To_2
                     JctObj(NextJct).OutputEnthalpyStag = Ho_2
                 End If

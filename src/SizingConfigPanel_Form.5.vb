@@ -479,7 +479,7 @@ Partial Class SizingConfigPanel_Form
         BTN_Lock.Down = False
     End Sub
 
-    Private Sub BTN_ShowPanel_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_ShowPanel.ItemClick
+    Friend Sub BTN_ShowPanel_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_ShowPanel.ItemClick
         If PNL_UndefinedItems.Visible Then
             PIC_Close_Click(sender, e)
         Else
@@ -491,7 +491,7 @@ Partial Class SizingConfigPanel_Form
     ''' <summary>
     ''' Undoes the last sizing change; the dropdown lists earlier ones.
     ''' </summary>
-    Private Sub BTN_Undo_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_Undo.ItemClick
+    Friend Sub BTN_Undo_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTN_Undo.ItemClick
         UndoRedoManager.UndoActionSet(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing, 1)
         CheckForEnableUndo()
     End Sub

@@ -384,7 +384,7 @@ Partial Module SolveMod
                     End With
 
 
-                Case JCT_DF 'Assigned Flow Rate
+                Case JunctionTypeEnum.FLOW_KNOWN 'Assigned Flow Rate
                     With JctObj(JctNum).JFlowKnown
                         If UnitsExist(.FlowUnits) Then
                             If .FlowType = FLOW_ASSIGNED Then

@@ -692,11 +692,11 @@ Partial Module SolveMod
                                 VaporDataExists = True
                             End If
                         Case UseFluidProperties, LoopthroughFluidLibAndUseFluidProperties
-                            If UnitsExist(ComponentData.SystemData.ProjectFluid(ProjectFluidIndex).VaporPressureUnits) Then
+                            If UnitsExist(ComponentData.SystemData.ProjectFluid(FluidIndex).VaporPressureUnits) Then
                                 ' These fluids also need a positive vapor pressure at the midpoint
                                 ' of the temperature range. For example, MinTemp 20 and MaxTemp 80
                                 ' are evaluated at 50.
-                                If ComponentData.SystemData.ProjectFluid(ProjectFluidIndex).GetVaporPressureValue((.MaxTemp + .MinTemp) / 2.0) > 0.0 Then
+                                If ComponentData.SystemData.ProjectFluid(FluidIndex).GetVaporPressureValue((.MaxTemp + .MinTemp) / 2.0) > 0.0 Then
                                     VaporDataExists = True
                                 End If
                             End If
@@ -708,7 +708,7 @@ Partial Module SolveMod
                                 VaporDataExists = True
                             End If
                         Case UseFluidProperties, LoopthroughFluidLibAndUseFluidProperties
-                            If UnitsExist(ComponentData.SystemData.ProjectFluid(ProjectFluidIndex).VaporPressureUnits) Then
+                            If UnitsExist(ComponentData.SystemData.ProjectFluid(FluidIndex).VaporPressureUnits) Then
                                 VaporDataExists = True
                             End If
                     End Select

@@ -416,7 +416,7 @@ Partial Friend Class Start_Form
             LBL_RightMgmtInfo.Text = "> Initializing application objects."
             My.Application.DoEvents()
 
-            Initialize()
+            ComponentData.Initialize()
 
             If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Setting up units")
             SetUpUnitArray()

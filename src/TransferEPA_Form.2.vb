@@ -9,7 +9,7 @@ Partial Friend Class TransferEPA_Form
     ''' </summary>
     Private Sub Import(file As Integer)
 
-        Dim epa_file As New EPA_Info
+        Dim epa_file As New EPANetFile.EPA_Info
 
         Dim maxJID As Integer = 0
         Dim maxPID As Integer = 0

@@ -64,7 +64,7 @@ Partial Friend Class TransferEPA_Form
 
     Private Sub Export(ByVal file As Integer)
         Errortext = ""
-        Dim EPA_Info As New EPA_Info
+        Dim EPA_Info As New EPANetFile.EPA_Info
         Dim Junction As JunctionCommon
         Dim Pipe As Pipe_Cls
         Dim dataSet As RawDataSet
@@ -436,7 +436,7 @@ Partial Friend Class TransferEPA_Form
     ''' Adds a bookend only when there is no upstream pipe or that pipe does not already start at a
     ''' bookend. nextBookendNumber is ByRef, so the caller's counter advances here.
     ''' </summary>
-    Friend Sub AddUpstreamBookend(ByVal JUNCTION As JunctionCommon, ByVal isVertical As Boolean, ByRef nextBookendNumber As Integer, ByVal export As EPA_Info, ByVal Xmax As Double, ByVal Ymax As Double)
+    Friend Sub AddUpstreamBookend(ByVal JUNCTION As JunctionCommon, ByVal isVertical As Boolean, ByRef nextBookendNumber As Integer, ByVal export As EPANetFile.EPA_Info, ByVal Xmax As Double, ByVal Ymax As Double)
 
         If (JUNCTION.GetUpstreamPipeIndex(False) = 0) OrElse Not (JctObj(PipeObj(JUNCTION.GetUpstreamPipeIndex(False)).UpstreamJctIndex).Name = "Bookend(upstream)") Then
             export.AddJct("Bookend(upstream)", nextBookendNumber, Math.Round(JUNCTION.Elevation * Convert_To_Feet(JUNCTION.ElevationUnits), 2), 0, 0, "")
@@ -457,7 +457,7 @@ Partial Friend Class TransferEPA_Form
 
     End Sub
 
-    Friend Sub AddDownstreamBookend(ByVal JUNCTION As JunctionCommon, ByVal isVertical As Boolean, ByRef nextBookendNumber As Integer, ByVal export As EPA_Info, ByVal Xmax As Double, ByVal Ymax As Double)
+    Friend Sub AddDownstreamBookend(ByVal JUNCTION As JunctionCommon, ByVal isVertical As Boolean, ByRef nextBookendNumber As Integer, ByVal export As EPANetFile.EPA_Info, ByVal Xmax As Double, ByVal Ymax As Double)
 
         ' Mirror of the upstream case. The offset is +32, so the pair brackets the junction.
         If (JUNCTION.GetDownstreamPipeIndex = 0) OrElse Not (JctObj(PipeObj(JUNCTION.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)") Then

@@ -12,7 +12,7 @@ Partial Friend Class TransferEPA_Form
     ''' valves and check-valve pipes. Pumps and valves without their own coordinates are placed from
     ''' their end nodes and joined to them with new or rewired pipes.
     ''' </summary>
-    Friend Sub MakeAllJunctionList(ByRef import As EPA_Info, jctcorrections As Dictionary(Of String, Integer))
+    Friend Sub MakeAllJunctionList(ByRef import As EPANetFile.EPA_Info, jctcorrections As Dictionary(Of String, Integer))
 
         Dim jctsEPA() As EPA_Jct = import.GetJcts
         Dim pumpsEPA() As EPA_Pump = import.GetPumps
@@ -399,7 +399,7 @@ Partial Friend Class TransferEPA_Form
     ''' Returns the index of the last vertex whose Number equals ID, or -1 if none does. The scan
     ''' never stops early, so a later match overrides an earlier one.
     ''' </summary>
-    Private Function GetLastVertexForPump_or_ValveFromID(ByRef import As EPA_Info, ID As Integer) As Integer
+    Private Function GetLastVertexForPump_or_ValveFromID(ByRef import As EPANetFile.EPA_Info, ID As Integer) As Integer
 
         Dim verts() As EPA_Vertex = import.GetVertices
         Dim i As Integer
@@ -417,7 +417,7 @@ Partial Friend Class TransferEPA_Form
     ''' <summary>
     ''' Stops at the first vertex whose Number equals ID; elements are read from index 1.
     ''' </summary>
-    Private Function VertExistsForPump_or_Valve(ByRef import As EPA_Info, ID As Integer) As Boolean
+    Private Function VertExistsForPump_or_Valve(ByRef import As EPANetFile.EPA_Info, ID As Integer) As Boolean
         Dim verts() As EPA_Vertex = import.GetVertices
         Dim i As Integer
         For i = 1 To verts.Length - 1
@@ -450,7 +450,7 @@ Partial Friend Class TransferEPA_Form
     ''' 12, then avj is 46; valve 3 becomes 46 and pump 5 becomes 47, while valve 50 is kept. Each
     ''' change is recorded in corrections as old number (as a string key) to new number.
     ''' </summary>
-    Friend Sub FixSpecialJunctionNumbers(jcts() As EPA_Jct, resvrs() As EPA_Reservoir, tanks() As EPA_Tank, valves() As EPA_Valve, pumps() As EPA_Pump, ByRef corrections As Dictionary(Of String, Integer), ByRef import As EPA_Info)
+    Friend Sub FixSpecialJunctionNumbers(jcts() As EPA_Jct, resvrs() As EPA_Reservoir, tanks() As EPA_Tank, valves() As EPA_Valve, pumps() As EPA_Pump, ByRef corrections As Dictionary(Of String, Integer), ByRef import As EPANetFile.EPA_Info)
 
         Dim i As Integer
         Dim avj As Integer = 0        '"Avaliable" Junction One greater than the maximum, rightful junction number now (may be bad), Resvrs and Tank numbers may be less
@@ -512,7 +512,7 @@ Partial Friend Class TransferEPA_Form
     ''' shifts everything so the smallest X and Y land on the 500 padding. Common junctions and
     ''' vertices get the same transform.
     ''' </summary>
-    Friend Sub CorrectNodeSpacing(import As EPA_Info)
+    Friend Sub CorrectNodeSpacing(import As EPANetFile.EPA_Info)
         Dim i As Integer
         Dim pipesEPA() As EPA_Pipe = import.GetPipes
         Dim start_jct, end_jct As EPA_CommonJct

@@ -457,6 +457,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const N2_FLUID As Integer = 16
     Friend Const O2_FLUID As Integer = 17
     Friend Const REFPROP_FLUID As Integer = 18
+    Friend Const CUSTOM As Integer = 19
 
     ' First used in SizingSummary_Form.3.vb.
     Friend Const PipeCostsDBField As Integer = 0
@@ -641,5 +642,8 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in Pipe_Cls.4.vb.
     Friend Const ProgramName As String = "ProgramName"
     Friend Const pipelistbase As Integer = 0
+
+    ' First used in CodeBase.Units_Mod.vb: the integer false flag, as ReliefValve's own FALSE_.
+    Friend Const FALSE_ As Integer = 0
 
 End Module

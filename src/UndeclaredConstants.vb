@@ -66,13 +66,6 @@ Friend Module UndeclaredConstants
 
 End Module
 
-Partial Friend Module Optimization_Mod
-
-    ''' <summary>Number of junction lists in the project (counted and reset by the optimisation dialogs).</summary>
-    Friend NumberOfProjectJctLists As Integer
-
-End Module
-
 Partial Friend Module SolveMod
 
     ''' <summary>Each pipe's standard and normal density (lbm/ft3), gathered by GetPipeOutputVars for standard and normal flow units and kept between calls.</summary>

@@ -72,8 +72,8 @@ Friend NotInheritable Class Junction_Cls
     Private Sub New()
     End Sub
     Public Enum jnctypeEnum
-        jnctypePump
-        jnctypeControlValve
+        jnctypePump = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
+        jnctypeControlValve = 9
     End Enum
     Public Enum JunctionTypeEnum
         Flow = 100

@@ -30,10 +30,10 @@ Friend Enum JctOutput
     GradeIn
 End Enum
 
-''' <summary>Gas flow solution method (SOLVMOD2.21.vb). Numbered as the adiabatic and isothermal members of HT.</summary>
+''' <summary>Gas flow solution method (SOLVMOD2.21.vb). The lumped methods of SolutionData.SolutionMethod: 6 adiabatic, 7 isothermal.</summary>
 Friend Enum FlowSolutionMethodEnum
-    ADIABATIC = 0
-    ISOTHERMAL = 1
+    ADIABATIC = 6
+    ISOTHERMAL = 7
 End Enum
 
 ''' <summary>Whether CreateCvVsTime_Form works in Cv or Kv. Numbers: guess.</summary>

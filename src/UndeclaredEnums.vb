@@ -1411,8 +1411,8 @@ Public Enum CompTypeEnum
     comptypeVALVE_PRV
     comptypeHEATEX
     comptypeRESERVOIR
-    CompTypeValve
-    CompTypeHeatExchanger
+    CompTypeValve = 8 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (JValve / JHeatExch follow)
+    CompTypeHeatExchanger = 15
 End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
@@ -2176,8 +2176,8 @@ End Enum
 
 ''' <summary>Used in Optimization_Mod.5.vb.</summary>
 Public Enum jctypEnum
-    optJPump
-    optJControlValve
+    optJPump = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
+    optJControlValve = 9
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
@@ -2419,11 +2419,11 @@ End Enum
 
 ''' <summary>Used in AssignedPressure_Form.5.vb, SOLVMOD2.27.vb.</summary>
 Public Enum eJctType
-    jcConstantPressure
-    langValve
-    langBC
-    langClosed
-    langJPump
+    jcConstantPressure = 4 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (langBC reads JFlowKnown, langValve JValve, langJPump JPump; langClosed = DEAD_END)
+    langValve = 8
+    langBC = 3
+    langClosed = 11
+    langJPump = 17
 End Enum
 
 ''' <summary>Used in CheckValve.8.vb.</summary>
@@ -3728,11 +3728,11 @@ End Enum
 
 ''' <summary>Used in AssignedPressure_Form.frm.vb, GraphData_Form.12.vb, HeatExchanger_Form.7.vb and 2 more.</summary>
 Public Enum ComponentTypeEnum
-    DB_Compressor
-    DB_PumpCenTrifugal
-    ControlValve
-    cPresSpecCompID
-    HeatExchanger
+    DB_Compressor = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (ControlValve is a LegType bound: value kept)
+    DB_PumpCenTrifugal = 17
+    ControlValve = 2
+    cPresSpecCompID = 4
+    HeatExchanger = 15
 End Enum
 
 ''' <summary>Used in Spray.9.vb.</summary>
@@ -4052,8 +4052,8 @@ End Enum
 
 ''' <summary>Used in AnalysisSetup_Form.3.vb.</summary>
 Public Enum PropCode
-    jun_PUMP
-    jun_FLOW
+    jun_PUMP = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
+    jun_FLOW = 3
 End Enum
 
 ''' <summary>Used in Tank_Form.7.vb.</summary>
@@ -4488,7 +4488,7 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.15.vb.</summary>
 Public Enum objJctTypeEnum
-    PUMP
+    PUMP = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
 ''' <summary>Used in SolveMod.51.vb.</summary>
@@ -4937,7 +4937,7 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.34.vb.</summary>
 Public Enum JctDeclarations
-    TankJunc
+    TankJunc = 2 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
 ''' <summary>Used in ControlValve.2.vb.</summary>
@@ -5256,7 +5256,7 @@ End Enum
 
 ''' <summary>Used in AssignedFlow.vb.</summary>
 Public Enum nodeTypes
-    nodeFlowKnown
+    nodeFlowKnown = 3 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (reads JFlowKnown)
 End Enum
 
 ''' <summary>Used in ModelData_Mod.3.vb.</summary>
@@ -5474,7 +5474,7 @@ End Enum
 
 ''' <summary>Used in AssignedFlow_Form.4.vb.</summary>
 Public Enum SpecificJctTypeEnum
-    Transient_Flow_Jct
+    Transient_Flow_Jct = 3 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (assigned flow form)
 End Enum
 
 ''' <summary>Used in SolutionProgress_Form.vb.</summary>
@@ -6220,7 +6220,7 @@ End Enum
 
 ''' <summary>Used in GlobalEdit_Junction_Form.vb.</summary>
 Public Enum objJctTypesEnum
-    objJctTypePump
+    objJctTypePump = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
 ''' <summary>Used in SolveMod.73.vb.</summary>
@@ -6260,7 +6260,7 @@ End Enum
 
 ''' <summary>Used in Optimization_Mod.9.vb.</summary>
 Public Enum gJctTypeEnum
-    PUMP
+    PUMP = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
@@ -6288,7 +6288,7 @@ End Enum
 
 ''' <summary>Used in Group_Cls.vb.</summary>
 Public Enum enumJunctionTypes
-    JctTypeSpray
+    JctTypeSpray = 16 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
@@ -6464,7 +6464,7 @@ End Enum
 
 ''' <summary>Used in CheckValve.10.vb.</summary>
 Public Enum componentJunctionType
-    checkValve
+    checkValve = 10 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
 ''' <summary>Used in SOLVMOD2.24.vb.</summary>
@@ -7025,7 +7025,7 @@ End Enum
 
 ''' <summary>Used in Spray.9.vb.</summary>
 Public Enum JunctionElementTypes
-    eJctSpray
+    eJctSpray = 16 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
 ''' <summary>Used in Branch_Form.6.vb.</summary>
@@ -7338,7 +7338,7 @@ End Enum
 
 ''' <summary>Used in HeatExchanger.4.vb.</summary>
 Public Enum CompConnectEnum
-    cnJHEX
+    cnJHEX = 15 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
 ''' <summary>Used in Screen_Form.6.vb.</summary>

@@ -19,7 +19,7 @@ Partial Class Workspace_Form
     ''' is never placed. If the user cancels, the import form and the progress dialog are closed and
     ''' the sub returns before any of the lists is shown.
     ''' </summary>
-    Friend Sub EPA_PlaceComponents(ByVal import As TransferEPA_Form.EPA_Info, ByVal JctCorrections As Dictionary(Of String, Integer), ByVal PipeCorrections As Dictionary(Of String, Integer), ByRef importForm As TransferEPA_Form)
+    Friend Sub EPA_PlaceComponents(ByVal import As EPANetFile.EPA_Info, ByVal JctCorrections As Dictionary(Of String, Integer), ByVal PipeCorrections As Dictionary(Of String, Integer), ByRef importForm As TransferEPA_Form)
 
         Dim Jcts() As EPANetFile.EPA_CommonJct = import.GetCommonJcts
 

@@ -44,7 +44,7 @@ Partial Class Workspace_Form
     ''' True only when no pipe starts at the node and exactly one pipe ends there; no inflow or two
     ''' or more inflows give False.
     ''' </summary>
-    Public Function EPA_IsDeadEnd(ByVal number As Integer, ByVal import As TransferEPA_Form.EPA_Info) As Boolean
+    Public Function EPA_IsDeadEnd(ByVal number As Integer, ByVal import As EPANetFile.EPA_Info) As Boolean
 
         'returns true if outfall node(deadend) 
 
@@ -70,7 +70,7 @@ Partial Class Workspace_Form
     ''' The mirror of EPA_IsDeadEnd: True only when no pipe ends at the node and exactly one pipe
     ''' starts there.
     ''' </summary>
-    Public Function EPA_IsAssignedFlow(ByVal number As Integer, ByVal import As TransferEPA_Form.EPA_Info)
+    Public Function EPA_IsAssignedFlow(ByVal number As Integer, ByVal import As EPANetFile.EPA_Info)
 
         'returns true if node with assigned flows
 
