@@ -481,6 +481,10 @@ Partial Module AFTAPI
     Public Enum ObjectType As Integer
         Pipe = 0
         Junction = 1
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        eJunction = 2
+        ePipe = 3
     End Enum
 
     Public Enum SetType As Integer

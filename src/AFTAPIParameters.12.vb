@@ -79,6 +79,10 @@ Partial Public Module AFTAPIParameters
       Public Enum MinMax
         Maximum = 0
         Minimum = 1
+          ' Names the code uses for which no stored value is known: numbered after the last
+          ' member, so they match no value stored or compared elsewhere.
+          Max = 2
+          Min = 3
       End Enum
       Friend Sub New(apiResponse As String, minMax As MinMax)
         Dim xmlResponse As XElement = XElement.Parse(apiResponse).Element("Get")
@@ -156,6 +160,9 @@ Partial Public Module AFTAPIParameters
         Analysis
         Pipe
         Junction
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        Input = 3
     End Enum
 
     ''' <summary>

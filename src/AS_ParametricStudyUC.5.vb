@@ -299,7 +299,7 @@ Partial Class AS_ParametricStudyUC
         If _focusChanging Then Exit Sub
 
         ' Only OPT_Max is handled. Unchecking Max stores Min, so both buttons stay covered.
-        _focusedDependent.APIParameter.ParameterMinMax = If(OPT_Max.Checked, AFTAPIParameters.APISimpleTransientGetResult.MinMax.Max, AFTAPIParameters.APISimpleTransientGetResult.MinMax.Min)
+        _focusedDependent.APIParameter.ParameterMinMax = If(OPT_Max.Checked, AFTAPIParameters.APISimpleTransientGetResult.MinMax.Maximum, AFTAPIParameters.APISimpleTransientGetResult.MinMax.Minimum)
 
     End Sub
 

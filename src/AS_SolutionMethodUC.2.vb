@@ -298,7 +298,7 @@ Partial Friend Class AS_SolutionMethodUC
 
             Dim ResponseMB As DialogResult
             ' The default button is No, so pressing Enter does not overwrite the user defaults.
-            ResponseMB = ShowMessage("Setting current window solution control preferences as the default will erase all previous user default settings. Are you sure you want to change the user defaults?", DialogType.YesNo, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button2, Nothing, MessageBoxOptions.None)
+            ResponseMB = ShowMessage("Setting current window solution control preferences as the default will erase all previous user default settings. Are you sure you want to change the user defaults?", DialogType.YesNo, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button2, Nothing, Nothing)
 
             If ResponseMB = Windows.Forms.DialogResult.No Then Exit Sub
             Cursor.Current = Cursors.WaitCursor

@@ -403,6 +403,9 @@ Partial Module CommonRootFinders
     ''' whole bounds</summary>
     NoApparentRootsUndefinedBounds
 
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      NOERROR = 10
   End Enum
 
 End Module

@@ -40,6 +40,11 @@ Partial Module ComponentData
     unitstyleMillions = 6
     unitstyleBillions = 9
     unitstyleTrillions = 12
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      ucnone = 13
+      OneUnit = 14
+      unitstyle_NONE = 15
   End Enum
 
   ''' <summary>
@@ -111,6 +116,109 @@ Partial Module ComponentData
     ''' above it unless this alias is moved.
     ''' </summary>
     objtypeLast = objtypeCostReportJcts
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      objtypeSetSolver = 59
+      objtypeControlReport = 60
+      objtypeSizingJunctionDesignReq = 61
+      objtypeSmoothingAnnotation = 62
+      objtypeAnnotationTextPipeGraph = 63
+      objtypeAnnotationLinePipeGraph = 64
+      objtypeAnnotationCirclePipeGraph = 65
+      objtypeAnnotationSquarePipeGraph = 66
+      objTypeAnnotationTextNetwork = 67
+      objTypeAnnotationLineNetwork = 68
+      objTypeAnnotationCircleNetwork = 69
+      objTypeAnnotationSquareNetwork = 70
+      objtypeOptCalcSummaryGraph = 71
+      objTypePIDCalcGsvTransientGraph = 72
+      objTypePIDCalcSystemCurveGraph = 73
+      objFMUVariable = 74
+      Scenarios = 75
+      Physical_Constants = 76
+      Global_Options_Enginering = 77
+      Global_Options_Financial = 78
+      objtypePump = 79
+      objtypeValve = 80
+      objtypeOChan = 81
+      objtypeTank = 82
+      objtypeFriendlyName = 83
+      objtypePipeOutput = 84
+      objtypeJctOutput = 85
+      objtypePumpOutput = 86
+      objtypeValveOutput = 87
+      objtypeOChanOutput = 88
+      objtypeTankOutput = 89
+      objtypeSSLOutput = 90
+      objtypeCostPipeSolverOutput = 91
+      objtypeCostJctSolverOutput = 92
+      objtypeCostJctOutput = 93
+      objtypeCostPipeOutput = 94
+      objtypeSSValvHeadLoss = 95
+      objtypePrincipalFlowCV = 96
+      objtypeSSValvOrifice = 97
+      objtypeGroupMaxMin = 98
+      objtypeGroupSum = 99
+      objtypeCkValve = 100
+      objtypeControlValve = 101
+      objtypeHex = 102
+      objtypeReliefValve = 103
+      objtypeThreeWayValve = 104
+      objtypeReservoir = 105
+      objtypeFlowSplitter = 106
+      objtypeFlowKnown = 107
+      objtypeCv_JEsp = 108
+      objtypeMB_Junction = 109
+      objtypeFittings = 110
+      objtypeDTWaveSpeedSet = 111
+      objtypePipelineLabel = 112
+      objtypeLossElementLabel = 113
+      objtypePumpTankLabel = 114
+      objtypeRegionLabel = 115
+      objtypeResultsOnlyLabel = 116
+      objtypeContDemandNode = 117
+      objtypeTimeSeriesPattern = 118
+      objtypeMultiEventLabel = 119
+      objtypeOffPageNode = 120
+      objtypeZoomLevelLabel = 121
+      objtypeCustomPipeSteadyOutput = 122
+      objtypeCustomJctSteadyOutput = 123
+      objtypeCustomPipeTransientOutput = 124
+      objtypeCustomJctTransientOutput = 125
+      objtypeCustomSummary = 126
+      objtypeDualDiamDynamics = 127
+      objtypePipe2PhaseHTOutput = 128
+      objtypeRimeIceHTOutput = 129
+      objtypePumpTitan = 130
+      objtypeValveTitan = 131
+      objtypeHeatExch = 132
+      objtypeCentrifuge = 133
+      objtypePumpTrans = 134
+      objtypeValveTrans = 135
+      objtypeHexTrans = 136
+      objtypeCentTrans = 137
+      objtypeGraph = 138
+      objtypeTran = 139
+      objtypeDisplayClass = 140
+      objtypeFixDesignPt = 141
+      objtypeSegment = 142
+      objtypeControlVolume = 143
+      objtypeGraphAnnotation = 144
+      objtypeLimitPoint = 145
+      objtypeTransientGraph = 146
+      objtypeValveVolume = 147
+      objtypeComponentSlurry = 148
+      NewODEComponent = 149
+      objtypeAscii = 150
+      objtypeJBranch = 151
+      objtypeCJct = 152
+      objtypeJunction = 153
+      objtypeLoss = 154
+      objtypeNone = 155
+      objtypeSupplyBoundary = 156
+      objtypeDischargeBoundary = 157
+      objtypeBackPressure = 158
+      objtypeModel = 159
   End Enum
 
   Friend Structure OutputDisplayStruct
@@ -535,6 +643,16 @@ Partial Module ComponentData
     prmJctWeirDownstreamBottomElev = 2807
     prmJctWeirDownstreamWeirHeight = 2808
     prmJctWeirDownstreamArea = 2809
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      prmPipeNameValue = 2810
+      prmJctHEXSecConvectionCoeff = 2811
+      prmJctHEXOverallUCalcMode = 2812
+      prmJctHEXRefConvectionCoeff = 2813
+      prmJctHEXRefMassFlow = 2814
+      prmJctHEXRefDynamicViscosity = 2815
+      prmJctHEXMetalConductivity = 2816
+      prmJctHEXConductiveLength = 2817
   End Enum
 
   ''' <summary>

@@ -117,10 +117,6 @@ Partial Module ComponentData
         requiredforce
         nominalforce
     End Enum
-    ''' <summary>Used in SolveMod.7.vb.</summary>
-    Public Enum Jct
-        JctTypeEnum
-    End Enum
     ''' <summary>Used in DesignAlert.vb.</summary>
     Public Enum jctOutputParams_HeaderOnly
         psia_Inlet
@@ -233,10 +229,6 @@ Partial Module ComponentData
         pressure_head_oft_Outlet
         NPSHR_ft
         DifferentialHead_ft
-    End Enum
-    ''' <summary>Used in SolveMod.7.vb.</summary>
-    Public Enum Solve
-        SolutionMethodEnum
     End Enum
     ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
     Public Enum SpecificHeatRatioEnum

@@ -16,6 +16,9 @@ Partial Friend Class CurveFit_Form
         statusCurveDone                 'Completed curves store as string
         statusOtherData                 'Pump-defined data (meshes, fluid constants, etc...)
         statusView                      'Just viewing the contents, not adding anything
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        statusDataLoaded = 5
     End Enum
 
     Private Enum ConfigDataRows
@@ -48,6 +51,10 @@ Partial Friend Class CurveFit_Form
         formusageCheckValveDecelData = 12
         formusageNSLHerschelBulkley = 13
         formusageHexOverallHeatTransferCoefficient = 14
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        formusageDerivativeOutletPressure = 15
+        formusageDerivativeInletPressure = 16
     End Enum
     Friend Enum pumpcomptypeEnum
         pumpcomptypePump
@@ -140,6 +147,12 @@ Partial Friend Class CurveFit_Form
 
         colDataTypePowerLawN
         colDataTypePowerLawK
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        colDataTypePump_DynamicHead = 32
+        colDataTypeTempSat = 33
+        colDataTypeEnthalpyfSat = 34
+        colDataTypePressureVapor = 35
     End Enum
 
     Friend Structure CurveFitConstStruct

@@ -531,7 +531,7 @@ Partial Friend Class DBCreate_Cost_Form
 
         With PipeMaterialList(mIndex)
             For i = 1 To .NumSizes
-                LocList = LocList & SepStr & .get_PipeSize(i).Name
+                LocList = LocList & SepStr & .PipeSize(i).Name
             Next
         End With
 
@@ -551,7 +551,7 @@ Partial Friend Class DBCreate_Cost_Form
         ' A positive size index lists that size's types. Otherwise the list covers every type of
         ' the material, filled by GetAllMaterialTypes into entries 1 to NumTypes.
         If sIndex > 0 Then
-            With PipeMaterialList(mIndex).get_PipeSize(sIndex)
+            With PipeMaterialList(mIndex).PipeSize(sIndex)
                 For i = 1 To .NumTypes
                     AllTypes = AllTypes & SepStr & MSTTrimSTD(.get_PipeType(i).Name)
                 Next i

@@ -444,7 +444,7 @@ Partial Class DBManage_Component_Form
             End If
         End With
 		' Set the image 
-		IMG_Junction.Image = FORMWorkspace.IMG_Toolbox.Item(JctType).Image
+		IMG_Junction.Image = FORMWorkspace.IMG_Toolbox(JctType).Image
 
 	End Sub
 	

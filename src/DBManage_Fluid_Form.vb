@@ -127,7 +127,7 @@ Partial Friend Class DBManage_Fluid_Form
             LST_Fluid.SelectedIndex = -1
             LST_Fluid.SelectedIndex = Find_ListBox_ListIndex(LST_Fluid, CurrentFluidObj.FluidName, False, False)
             If CurrentFluidObj.DBSourceNum > 0 Then
-                DatabaseObj(CurrentFluidObj.DBSourceNum).ItemData(1) = 1            'Set status to say the database has been altered
+                DatabaseObj(CurrentFluidObj.DBSourceNum).DBField(DatabaseObject.dbFieldTypes.dbFieldFluids) = DatabaseObject.dbFieldStatusEnum.dbFieldConnected            'Set status to say the database has been altered
             End If
 
             Cursor.Current = Cursors.Default

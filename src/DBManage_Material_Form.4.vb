@@ -51,13 +51,13 @@ Partial Friend Class DBManage_Material_Form
                         ' Constant i goes to label LBL_Text_(i+3), and 97+i gives its letter. For
                         ' example, i=2 writes "c: ..." to LBL_Text_5.
                         Select Case i + 3
-                            Case 3 : .LBL_Text_3.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitValue(PropertyIndex, i))
-                            Case 4 : .LBL_Text_4.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitValue(PropertyIndex, i))
-                            Case 5 : .LBL_Text_5.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitValue(PropertyIndex, i))
-                            Case 6 : .LBL_Text_6.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitValue(PropertyIndex, i))
-                            Case 7 : .LBL_Text_7.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitValue(PropertyIndex, i))
+                            Case 3 : .LBL_Text_3.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitConstant(PropertyIndex, i))
+                            Case 4 : .LBL_Text_4.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitConstant(PropertyIndex, i))
+                            Case 5 : .LBL_Text_5.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitConstant(PropertyIndex, i))
+                            Case 6 : .LBL_Text_6.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitConstant(PropertyIndex, i))
+                            Case 7 : .LBL_Text_7.Text = Convert.ToChar(97 + i) & ": " & ToSTR(PipeMaterialList(MaterialIndex).CurveFitConstant(PropertyIndex, i))
                         End Select
-                        Curve(i) = PipeMaterialList(MaterialIndex).CurveFitValue(PropertyIndex, i)
+                        Curve(i) = PipeMaterialList(MaterialIndex).CurveFitConstant(PropertyIndex, i)
                     Next i
                 Case 2 'interpolate X-Y Data
                     .LBL_Text_1.Text = "X-Y Interpolated Data, " & GetPipeMaterialPropertyText(PropertyIndex, True) _

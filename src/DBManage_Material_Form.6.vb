@@ -302,12 +302,12 @@ Partial Friend Class DBManage_Material_Form
 					If PipeMaterialList(MaterialIndex).PhysicalPropertyIsPolynomial(I) = False Then ' constant
 						If PipeMaterialList(MaterialIndex).PhysicalPropertyUnitFamily(I) < 0 Then ' no units
 							' A unitless constant of 0 or less counts as having no data.
-							If PipeMaterialList(MaterialIndex).PhysicalProperty(I,0) <= 0 Then ' blank
+							If PipeMaterialList(MaterialIndex).CurveFitConstant(I,0) <= 0 Then ' blank
 								.AddItem("Data" & vbTab & "None")
 							Else
 								' Coefficients are labelled by letter from character 97, "a". For
 								' example, three curve-fit constants give rows a, b and c.
-								.AddItem(Convert.ToChar(97) & vbTab & ToSTR(PipeMaterialList(MaterialIndex).PhysicalProperty(I,0)))
+								.AddItem(Convert.ToChar(97) & vbTab & ToSTR(PipeMaterialList(MaterialIndex).CurveFitConstant(I,0)))
 							End If
 						Else ' with units
 							If UnitsExist(PipeMaterialList(MaterialIndex).PropertyUnits(I)) = False Then
@@ -315,7 +315,7 @@ Partial Friend Class DBManage_Material_Form
 							Else
 								.AddItem("Units" & vbTab & PipeMaterialList(MaterialIndex).PropertyUnits(I))
 								Call SetGridCellColor(GRD_PhysicalProperties,SystemColors.ButtonFace,.Rows - 1,.Cols - 1)
-								.AddItem(Convert.ToChar(97) & vbTab & ToSTR(PipeMaterialList(MaterialIndex).PhysicalProperty(I,0)))
+								.AddItem(Convert.ToChar(97) & vbTab & ToSTR(PipeMaterialList(MaterialIndex).CurveFitConstant(I,0)))
 							End If
 						End If
 						
@@ -332,7 +332,7 @@ Partial Friend Class DBManage_Material_Form
 								.AddItem("Units" & vbTab & PipeMaterialList(MaterialIndex).PropertyUnits(I))
 								Call SetGridCellColor(GRD_PhysicalProperties,SystemColors.ButtonFace,.Rows - 1,.Cols - 1)
 								For J = 0 To PipeMaterialList(MaterialIndex).NumCurveFitConsts(I) - 1
-									.AddItem(Convert.ToChar(97 + J) & vbTab & ToSTR(PipeMaterialList(MaterialIndex).PhysicalProperty(I,J)))
+									.AddItem(Convert.ToChar(97 + J) & vbTab & ToSTR(PipeMaterialList(MaterialIndex).CurveFitConstant(I,J)))
 								Next J
 							End If
 							

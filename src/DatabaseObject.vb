@@ -18,6 +18,18 @@ Friend Class DatabaseObject
         dbsourcetypeKBase = 6
         dbsourcetypeAFTPipeMat = 7 '//reserved field for the material library in the demo
         dbsourcetypeModelFile = 8  '//used for saved objects that need fields but no separate DB
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        dbsourcetypeAFTCustom = 9
+        dbsourcetypeImportedASCII = 10
+        dbsourcetypeProjectFolder = 11
+        UserTextFileSourceType = 12
+        dbsourcetypeXML = 13
+        dbsourcetypeIndUser = 14
+        dbSourceTypeLibrary = 15
+        dbsourcetypeLastResult = 16
+        dbsourcetypeOriginalFile = 17
+        dbsourcetypeMAT = 18
     End Enum
 
     ''' <summary>
@@ -31,6 +43,13 @@ Friend Class DatabaseObject
         dbcategoryKBaseCostData = 4
         dbcategoryEnergyCost = 5
         dbcategoryLast = dbcategoryEnergyCost
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        dbtypeCost = 6
+        dbtypeCEDD = 7
+        dbCategorySub_Pressure = 8
+        dbCategorySub_InputSelary = 9
+        dbcategoryGeneratedResults = 10
     End Enum
 
     ''' <summary>

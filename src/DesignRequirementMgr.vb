@@ -462,7 +462,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = cvconstEnum.CN_CV_MAX_CV
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drICVCONST
                 mvarConstraintValidClosed(ConstraintCount) = False
-				mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+				mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Cv Valve"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -471,7 +471,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = cvconstEnum.CN_CV_MIN_CV
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drICVCONST
                 mvarConstraintValidClosed(ConstraintCount) = False
-				mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+				mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Cv Valve"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -480,7 +480,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = cvconstEnum.CN_CV_MAX_OPENPCT
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drPCT
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Open Percentage"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -489,7 +489,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = cvconstEnum.CN_CV_MIN_OPENPCT
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drPCT
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Open Percentage"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -498,7 +498,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = cvconstEnum.CN_CV_MAX_DPO
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-				mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+				mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -507,7 +507,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = cvconstEnum.CN_CV_MIN_DPO
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-				mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+				mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -516,7 +516,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = cvconstEnum.CN_CV_MAX_DP
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-				mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+				mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Static"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -525,7 +525,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = cvconstEnum.CN_CV_MIN_DP
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-				mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+				mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Static"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -570,7 +570,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MAX_PRES
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -579,7 +579,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MIN_PRES
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -590,7 +590,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MAX_DPO
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Rise Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -599,7 +599,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MIN_DPO
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Rise Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -608,7 +608,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MAX_DP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Rise Static"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -617,7 +617,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MIN_DP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Rise Static"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -626,7 +626,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MAX_POWER
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPOWER
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Power"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -635,7 +635,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MIN_POWER
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPOWER
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Power"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -645,7 +645,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MAX_PCT_BEP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drPCT
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "% Flow of BEP"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -654,7 +654,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MIN_PCT_BEP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drPCT
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "% Flow of BEP"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -664,7 +664,7 @@ Friend Class DesignRequirementMgr
                 ' Pump speed limits use the percent unit type, the same as the % Flow of BEP rows.
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drPCT
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Speed"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -673,7 +673,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pumpconstEnum.CNPUMP_MIN_SPEED
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drPCT
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Speed"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -724,7 +724,7 @@ Friend Class DesignRequirementMgr
 				mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_MFLOW
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIMFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-				mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+				mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mass Flow Rate"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -733,7 +733,7 @@ Friend Class DesignRequirementMgr
 				mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_MFLOW
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIMFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-				mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+				mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mass Flow Rate"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -743,7 +743,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_PGRAD
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSUREGRADIENT
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Gradient"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -752,7 +752,7 @@ Friend Class DesignRequirementMgr
 				mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_PGRAD
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSUREGRADIENT
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Gradient"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -768,7 +768,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_P_INLET_STAG
 				mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -777,7 +777,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_P_INLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -787,7 +787,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_P_OUTLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -797,7 +797,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_P_OUTLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -806,7 +806,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_P_OVERALL_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -815,7 +815,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_P_OVERALL_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -825,7 +825,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_P_INLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -834,7 +834,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_P_INLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -843,7 +843,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_P_OUTLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -852,7 +852,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_P_OUTLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -861,7 +861,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_P_OVERALL_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -870,7 +870,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_P_OVERALL_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIPRESSURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -881,7 +881,7 @@ Friend Class DesignRequirementMgr
                 ' UnitEnum value.
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Reynolds Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -890,7 +890,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_REYNOLDS_INLET
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Reynolds Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -899,7 +899,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_REYNOLDS_OUTLET
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Reynolds Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -908,7 +908,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_REYNOLDS_OUTLET
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Reynolds Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -917,7 +917,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_REYNOLDS_OVERALL
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Reynolds Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -926,7 +926,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_REYNOLDS_OVERALL
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Reynolds Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -936,7 +936,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_MACH_INLET
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mach Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -945,7 +945,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_MACH_INLET
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mach Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -954,7 +954,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_MACH_OUTLET
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mach Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -963,7 +963,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_MACH_OUTLET
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mach Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -972,7 +972,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_MACH_OVERALL
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mach Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -981,7 +981,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_MACH_OVERALL
                 mvarConstraintUnitType(ConstraintCount) = -1
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mach Number"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -990,7 +990,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_DPO
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -999,7 +999,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_DPO
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1008,7 +1008,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_DP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Static"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1017,7 +1017,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_DP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Static"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1026,7 +1026,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_T_INLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drITEMPERATURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Temperature Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1035,7 +1035,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_T_INLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drITEMPERATURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Temperature Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1044,7 +1044,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_T_OUTLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drITEMPERATURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Temperature Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1053,7 +1053,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_T_OUTLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drITEMPERATURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Temperature Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1062,7 +1062,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_T_INLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drITEMPERATURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Temperature Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1071,7 +1071,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_T_INLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drITEMPERATURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Temperature Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1080,7 +1080,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_T_OUTLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drITEMPERATURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Temperature Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1089,7 +1089,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_T_OUTLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drITEMPERATURE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Temperature Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1098,7 +1098,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_VEL_INLET
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIVELOCITY
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Velocity"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1107,7 +1107,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_VEL_INLET
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIVELOCITY
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Velocity"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1116,7 +1116,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_VEL_OUTLET
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIVELOCITY
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Velocity"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1125,7 +1125,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_VEL_OUTLET
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIVELOCITY
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Velocity"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1134,7 +1134,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_VEL_OVERALL
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIVELOCITY
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Velocity"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -1143,7 +1143,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_VEL_OVERALL
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIVELOCITY
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Velocity"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -1152,7 +1152,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_VFLOW_INLET
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Volumetric Flow Rate"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1161,7 +1161,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_VFLOW_INLET
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Volumetric Flow Rate"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1170,7 +1170,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_VFLOW_OUTLET
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Volumetric Flow Rate"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1179,7 +1179,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_VFLOW_OUTLET
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Volumetric Flow Rate"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1188,7 +1188,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_VFLOW_OVERALL
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Volumetric Flow Rate"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -1197,7 +1197,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_VFLOW_OVERALL
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Volumetric Flow Rate"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOverall
 
@@ -1207,7 +1207,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_H_INLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIEnthalpy
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Enthalpy Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1216,7 +1216,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_H_INLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIEnthalpy
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Enthalpy Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1225,7 +1225,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_H_OUTLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIEnthalpy
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Enthalpy Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1234,7 +1234,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_H_OUTLET_STAG
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIEnthalpy
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Enthalpy Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1243,7 +1243,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_H_INLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIEnthalpy
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Enthalpy Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1252,7 +1252,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_H_INLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIEnthalpy
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Enthalpy Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeInlet
 
@@ -1261,7 +1261,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_H_OUTLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIEnthalpy
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Enthalpy Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1270,7 +1270,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MIN_H_OUTLET_STATIC
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIEnthalpy
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Enthalpy Static"
                 mvarConstraintTypeLocation(ConstraintCount) = ConstraintLocation.drPipeOutlet
 
@@ -1285,7 +1285,7 @@ Friend Class DesignRequirementMgr
                     mvarConstraintUnitType(ConstraintCount) = UnitEnum.drPCT
                     ' These two ratio rows are the only ones marked valid in the closed state.
                     mvarConstraintValidClosed(ConstraintCount) = True
-                    mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                    mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                     mvarConstraintTypeFamilyName(ConstraintCount) = "MOP / MAOP Ratio"
                     mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1294,7 +1294,7 @@ Friend Class DesignRequirementMgr
                     mvarConstraintType(ConstraintCount) = pipeconstEnums.CNPIPE_MAX_OD_WALLTHICK_RATIO
                     mvarConstraintUnitType(ConstraintCount) = UnitEnum.drPCT
                     mvarConstraintValidClosed(ConstraintCount) = True
-                    mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                    mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                     mvarConstraintTypeFamilyName(ConstraintCount) = "OD/Wall Thickness Ratio"
                     mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1333,7 +1333,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = jctconstEnum.CN_JCT_MAX_MFLOW
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIMFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mass Outflow"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1343,7 +1343,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = jctconstEnum.CN_JCT_MIN_MFLOW
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIMFLOWRATE
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Mass Outflow"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1354,7 +1354,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = jctconstEnum.CN_JCT_MAX_SHUTOFF_DP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Shutoff Delta Pressure"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1363,7 +1363,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = jctconstEnum.CN_JCT_MAX_DPO
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1372,7 +1372,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = jctconstEnum.CN_JCT_MIN_DPO
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Stagnation"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1381,7 +1381,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = jctconstEnum.CN_JCT_MAX_DP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMax
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMax
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Static"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 
@@ -1390,7 +1390,7 @@ Friend Class DesignRequirementMgr
                 mvarConstraintType(ConstraintCount) = jctconstEnum.CN_JCT_MIN_DP
                 mvarConstraintUnitType(ConstraintCount) = UnitEnum.drIDELTAPRES
                 mvarConstraintValidClosed(ConstraintCount) = False
-                mvarConstraintMinMax(ConstraintCount) = ConstraintMaxMin.drMin
+                mvarConstraintMinMax(ConstraintCount) = ConstraintMinMaxEnum.ConstraintMin
                 mvarConstraintTypeFamilyName(ConstraintCount) = "Pressure Drop Static"
                 mvarConstraintTypeLocation(ConstraintCount) = -1
 

@@ -823,7 +823,7 @@ Again:
 
     End Function
 
-    Friend Function FindPipeIndexFromNumber(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As Integer
+    Friend Shared Function FindPipeIndexFromNumber(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As Integer
         Dim i As Integer
 
         For i = 1 To pipes.Length - 1
@@ -866,7 +866,7 @@ Again:
     ''' <summary>
     ''' A return of 0 means no emitter, since index 0 is never tested.
     ''' </summary>
-    Friend Function FindEmitterIndex(ByVal number As Integer, ByVal import As EPA_Info) As Integer
+    Friend Shared Function FindEmitterIndex(ByVal number As Integer, ByVal import As EPA_Info) As Integer
         Dim emitters() As EPA_Emitter = import.GetEmitters
         Dim i As Integer
         For i = 1 To emitters.Length - 1
@@ -883,7 +883,7 @@ Again:
     ''' Unlike the other lookups, this scan starts at index 0 and skips empty slots. It returns
     ''' Nothing when the node has no coordinate.
     ''' </summary>
-    Friend Function FindCoord(ByVal JunctionNum As Integer, ByVal import As EPA_Info) As EPA_Coordinate
+    Friend Shared Function FindCoord(ByVal JunctionNum As Integer, ByVal import As EPA_Info) As EPA_Coordinate
 
         Dim i As Integer
         Dim AllCoords() As EPA_Coordinate = import.GetCoords

@@ -6,7 +6,7 @@ Partial Friend Class EPANetFile
     ''' from a real junction rather than zero keeps negative layouts right: with CenterX values -5
     ''' and -2 the result is -2, not 0.
     ''' </summary>
-    Public Function GetMaxX() As Double
+    Public Shared Function GetMaxX() As Double
         Dim index As Integer, maxX As Double
 
         'Initialize maxX
@@ -24,7 +24,7 @@ Partial Friend Class EPANetFile
     ''' <summary>
     ''' Same rules as GetMaxX, applied to CenterY.
     ''' </summary>
-    Public Function GetMaxY() As Double
+    Public Shared Function GetMaxY() As Double
         Dim index As Integer, maxY As Double
 
         'Initialize maxY

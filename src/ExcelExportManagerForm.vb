@@ -71,6 +71,10 @@ Partial Friend Class ExcelExportManager_Form
         grdExportObjsColExcelComments
         grdExportObjsColShowMeButton
         grdExportObjsColMax = grdExportObjsColShowMeButton
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        grdExportObjsColIncludeRowHdg = 14
+        grdExportObjsColOrientation = 15
     End Enum
 
     Private Sub CHK_ClearSheetData_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CHK_ClearSheetData.CheckedChanged

@@ -36,6 +36,23 @@ Friend Class FittingLossItem
     ''' This alias marks the last category. It must move if a category is added after Flange.
     ''' </summary>
     [addlossCatMax] = addlossCatFlange   'Value for the maximum choice in the array codes
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      addlossIndeterminate = 8
+      addlossUnknown = 9
+      addlossCatInElement1 = 10
+      Abrupt_90_Reducing = 11
+      Abrupt_Expansion = 12
+      Abrupt_Reducing = 13
+      Abrupt_Square = 14
+      addlossFlangeGasket = 15
+      addlossCatNozzle = 16
+      addlossCatClosedSystems = 17
+      addlossCatIntegral = 18
+      Pig = 19
+      Screen = 20
+      Obstruction = 21
+      _ATMOS = 22
   End Enum
   Public Category As addlossCatEnum
 
@@ -56,6 +73,9 @@ Friend Class FittingLossItem
     ''' This alias marks the last geometry kind. It must move if one is added after PipeSize.
     ''' </summary>
     [addlossGeometryMax] = addlossGeometryPipeSize
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      addlossIndeterminate = 10
   End Enum
   Public AddLossGeometry As addlossGeometryEnum
   Public AddLossGeometryValue As Single

@@ -260,10 +260,10 @@ ErrHandler:
 						End Select
                     Case 3
 						' Parameter 3 needs heat transfer modeled, a convection or buried-pipe
-						' model, a positive solver resistance at HTResistance(3), and
+						' model, a positive solver thickness of HTResistance(3), and
 						' ResistanceGeometry 0.
 						If IsHeatTransferModeled() And (.HeatTransferModel = HT.Convection Or .HeatTransferModel = HT.Convection_HeatFlux Or .HeatTransferModel = HT.Convection_HeatTrace Or .HeatTransferModel = HT.BuriedPipe) Then
-							If .HTResistance(3)(diaChangeEnum.diaSolver) <= 0 Or .ResistanceGeometry <> 0 Then CheckVariable = False
+							If .HTResistance(3).ThicknessFeet(diaChangeEnum.diaSolver) <= 0 Or .ResistanceGeometry <> 0 Then CheckVariable = False
 						Else
 							CheckVariable = False
 						End If

@@ -699,6 +699,8 @@ Partial Module GlobalDeclarations
     ''' <summary>Used in Workspace_Mod.10.vb.</summary>
     Public Enum ValveStateConstants
         ValveClosed
+        Open = 1
+        Closed = 2
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum ViscosityConstantEnum

@@ -1867,6 +1867,9 @@ Friend Module GlobalDeclarations
         ConstantPressure = 0
         SubZeroDensity = 1
         UseTable = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        None_ = 3
     End Enum
 
     Friend Enum AnimationModeEnum
@@ -1909,6 +1912,15 @@ Friend Module GlobalDeclarations
         ''' Equals baseareaDownstreamReduced, the last real value.
         ''' </summary>
         baseareaMax = 5
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        MitreredArea = 6
+        UserBaseArea = 7
+        Entered = 8
+        areanone = 9
+        areatable = 10
+        areadowngaugeD1toD2 = 11
+        areacalculated = 12
     End Enum
 
     Friend Enum BatchRunTypeEnum
@@ -1951,6 +1963,12 @@ Friend Module GlobalDeclarations
         CHOKED_REGULAR = 2
         CHOKE_UNIQUE = 3
         SET_FLOW_EXCEEDS_CHOKED_FLOW = 4
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        BOUNDED_REGULAR = 5
+        BOUNDED_FACTORED = 6
+        CHOKE_RECHECK = 7
+        CHOKED_JUNCTIONS = 8
     End Enum
 
     Friend Enum CompressorMapTypeEnum
@@ -1973,6 +1991,9 @@ Friend Module GlobalDeclarations
         TYPE_AREA = 0
         TYPE_DIAMETER = 1
         DiameterTypeMax = 1
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        RectangularType = 2
     End Enum
 
     Friend Enum EnthalpyModelEnum
@@ -1992,6 +2013,11 @@ Friend Module GlobalDeclarations
         TYPE_MASSFLOW_CORRECTED = 5
         TYPE_MASSFLOW_NONDIMENSIONAL = 6
         FlowTypeMax = 6
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        CompressibleFlow = 7
+        FLOWTYPE_ABSOL = 8
+        FLOWTYPE_RELATIVE = 9
     End Enum
 
     Friend Enum ForceNodeTypeEnum
@@ -2359,6 +2385,10 @@ Friend Module GlobalDeclarations
         GraphProfileNusseltNumberExt = 27
         GraphProfileRayleighNumberExt = 28
         GraphProfileGrashoffNumberExt = 29
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        GraphAxialPointX = 30
+        GraphProfileXDistance = 31
     End Enum
 
     Friend Enum GraphTypeEnum
@@ -2373,6 +2403,9 @@ Friend Module GlobalDeclarations
         SlurrySystemCurve = 7
         SystemCurve = 8
         ForceVsFrequency = 9
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        None = 10
     End Enum
 
     Friend Enum GridDataType
@@ -2413,6 +2446,18 @@ Friend Module GlobalDeclarations
         Convection_HeatTrace = 6
         BuriedPipe = 7
         AdiabaticAtExternalSurface = 8
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        HeatTransferCoeff = 9
+        FreeHeatTransferCoeff = 10
+        InternalHeatTransferCoeff = 11
+        Enable_HT_LimitHS = 12
+        Enable_HT_Dittus = 13
+        Enable_HT_Sieder = 14
+        Limit_HS_to_HG = 15
+        SensibleHeatFlux = 16
+        MinHeatTransfer = 17
+        MaxHeatTransfer = 18
     End Enum
 
     Friend Enum HTResistEnum
@@ -2555,6 +2600,15 @@ Friend Module GlobalDeclarations
         OUT_JCT_NONNEWTONIAN_WASAPPLIED = 68
         OUT_JCT_SOUND_POWER_LEVEL = 69
         OUT_JCT_EXPANSIBILITY_FACTOR = 70
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        OUT_JCT_P = 71
+        OUT_JCT_P0 = 72
+        OUT_JCT_HGL = 73
+        OUT_JCT_EGL = 74
+        OUT_JCT_T = 75
+        OUT_JCT_T0 = 76
+        OUT_JCT_Elev = 77
     End Enum
 
     Friend Enum JctSpecialParameters
@@ -2595,6 +2649,100 @@ Friend Module GlobalDeclarations
         WEIR = 28
         TURBINE = 29
         MaxJctType = 29
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        jctTypeOrificeSpray = 30
+        cttypeNonPressure = 31
+        cttypeSink = 32
+        cttypeSource = 33
+        cttypeUserMisc = 34
+        cttypeBoundary = 35
+        cttypePumpFan = 36
+        cttypeValve = 37
+        cttypeABS = 38
+        cttypeSurgeTank = 39
+        cttypeCV = 40
+        cttypePRV = 41
+        cttypeFCV = 42
+        cttypeSurgeValve = 43
+        AdverseSourceSink = 44
+        CompressibleSource = 45
+        RuptureDisk = 46
+        ValveControl = 47
+        HydraulicSource = 48
+        HeatExchangerCounterflow = 49
+        SourceSink = 50
+        CompressibleSourceSink = 51
+        PumpControl = 52
+        Swing = 53
+        TeeCheckValve = 54
+        ExitLossTank = 55
+        ValveCurveQ = 56
+        Control = 57
+        ValveCurveCdA = 58
+        FLOWSECTION = 59
+        EXITJUNCTION = 60
+        FLOWJUNCTION = 61
+        Exit = 62
+        NoJunc = 63
+        jHose = 64
+        jAdiabaticJoin = 65
+        jctCOMPRESSOR = 66
+        Jct_AttachedVent = 67
+        Jct_Special_Event = 68
+        Jct_ValveMember = 69
+        ampty = 70
+        jcttypeBoundary = 71
+        jcttypeBC = 72
+        jcttypeBC_Flow = 73
+        jcttypeCV_2Pipes = 74
+        jcttypeCV_1Pipe = 75
+        jcttypePurge = 76
+        jcttypeSource = 77
+        jcttypeSilencer = 78
+        jcttypeTurbo = 79
+        jcttypePumpSubmerged = 80
+        jcttypeMixer = 81
+        jcttypeSwitch = 82
+        jctSection = 83
+        jctAccumulator = 84
+        jctBleedValve = 85
+        jctFlowMeas = 86
+        jctFlowRateQ = 87
+        JctTypeRoe = 88
+        JctTypeDemand = 89
+        JctTypeCavity = 90
+        JctTypeFlowControl = 91
+        JctTypePressureBreaker = 92
+        JctTypeBackPressureValve = 93
+        JctTypeHydrant = 94
+        JctTypeUserDefined = 95
+        jctRegXtic = 96
+        GENERAL = 97
+        CV_REGULATOR = 98
+        jctPARALLELTANK = 99
+        jctBRANCHWITHCV = 100
+        jctPRESSUREKNOWNWITHCV = 101
+        V_BURSTDISK = 102
+        V_RUPTUREDISK = 103
+        V_PRVPSV_RUPTUREDISK_COMBO = 104
+        MWSource = 105
+        Pressure_Boundary = 106
+        Demand_Node = 107
+        Throttle_Control_Valve = 108
+        Storage_Tank = 109
+        HGLBoundary = 110
+        Junction = 111
+        Gate_Valve = 112
+        Inlet = 113
+        Flowrate_Emitter = 114
+        Outlet = 115
+        Waste_Source = 116
+        PRFlowBoundary = 117
+        PRHeadBoundary = 118
+        PROutlet = 119
+        TPRV = 120
+        BPRV = 121
     End Enum
 
     Friend Enum LangGroupEnum
@@ -2640,6 +2788,9 @@ Friend Module GlobalDeclarations
         ListSelectWorkspacePipes = 2
         ListSelectWorkspaceJcts = 3
         ListSelectSpecial = 4
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        ListSelectWorkspace = 5
     End Enum
 
     Public Structure MEMORYSTATUS
@@ -2672,6 +2823,11 @@ Friend Module GlobalDeclarations
         modelIsSaved = 0
         modelNotSavedDoNotEraseOutput = 1
         modelNotSavedEraseOutputRequired = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        Cancel_Command_No_Msg = 3
+        stFlagUnknown = 4
+        modelNotSaveFlagInitializeVal = 5
     End Enum
 
     Friend Enum ModuleEnum
@@ -2691,6 +2847,13 @@ Friend Module GlobalDeclarations
         multiscenerrorXTSFrequency = 3
         multiscenerrorXTSStartTime = 4
         multiscenerrorXTSDeltaTime = 5
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        multiscenerrorNoError = 6
+        multiscenerrorFileCloseError = 7
+        multiscenerrorFileExistError = 8
+        multiscenerrorFileOpenError = 9
+        multiscenerrorOutputFileIncomplete = 10
     End Enum
 
     Friend Enum NFPAmodeEnum
@@ -2698,6 +2861,9 @@ Friend Module GlobalDeclarations
         NFPAmodeIgnore = 1
         NFPAmodeQuickEasy = 2
         NFPAmodeExhaustive = 3
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        disabled = 4
     End Enum
 
     Friend Enum NumFormatEnum
@@ -2829,6 +2995,11 @@ Friend Module GlobalDeclarations
         PIPE_INTERNAL_MASS = 31
         PIPE_INTERNAL_TSAT = 32
         PIPE_INTERNAL_TSUPHEAT = 33
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        PIPE_INTERNAL_VISCOSITY_USED = 34
+        PIPE_INTERNAL_DIAM = 35
+        PIPE_INTERNAL_RHO_INPUT = 36
     End Enum
 
     Friend Enum PipeOptOutputEnum
@@ -3072,6 +3243,9 @@ Friend Module GlobalDeclarations
         TYPE_EFFICIENCY = 0
         TYPE_POWER = 1
         PowerTypeMax = 1
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        powertypeANSIPower = 2
     End Enum
 
     Friend Enum PressureAmbientLocationEnum
@@ -3091,6 +3265,24 @@ Friend Module GlobalDeclarations
         TYPE_COMPRESSION_RATIO = 8
         TYPE_COMPRESSOR_MAP = 9
         PressureTypeMax = 9
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        pressuretypeHeadAsPressure = 10
+        pressuretypePressurewithBackPress = 11
+        pressuretypeDelP = 12
+        RefInletConditions = 13
+        PowerTypeAFDD = 14
+        PressureTypeTotal = 15
+        PressureTypeStatic = 16
+        IsAbsolutePressure = 17
+        PressureTypeDirect = 18
+        Stagnation = 19
+        Static = 20
+        Unspecified = 21
+        PRESSTYPE_ABSOL = 22
+        PRESSTYPE_RELATIVE = 23
+        StaticPressure = 24
+        StagnationPressure = 25
     End Enum
 
     Friend Enum PrimaryWindowEnum
@@ -3112,6 +3304,10 @@ Friend Module GlobalDeclarations
         PumpCtrlTypeHeadSuction = 5
         PumpCtrlTypePressureSuction = 6
         PumpCtrlTypePressureRatio = 7
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        ctrlNone = 8
+        None = 9
     End Enum
 
     Friend Enum PumpExceedCtrlEnum
@@ -3168,6 +3364,13 @@ Friend Module GlobalDeclarations
         PumpTransientModelStartFourQuadKnownTorque = 6
         PumpTransientModelFourQuadNoTransient = 7
         PumpTransientModelMax = 7
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        TransientPDMotorDriven = 8
+        TransientMeasuredData = 9
+        TransientIdealPresAndGate = 10
+        TransientMotorDrivenAsynchDirect = 11
+        TransientMotorDrivenSynchDirect = 12
     End Enum
 
     Friend Enum PumpTypeEnum
@@ -3178,6 +3381,11 @@ Friend Module GlobalDeclarations
         PumpTypeFixedPressureRise = 4
         PumpTypeFixedCompressionRatio = 5
         PumpTypeReciprocatingCompressor = 6
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        Pump_Centrifugal = 7
+        UndefinedType = 8
+        CompressorPumpReversed = 9
     End Enum
 
     Public Structure RECT
@@ -3205,6 +3413,11 @@ Friend Module GlobalDeclarations
         SlurryDerateMethodWarman = 2
         SlurryDerateMethodUser = 3
         SlurryDerateMethod4CMHI = 4
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        slurryderatemethodBarske = 5
+        slurryderatemethodGodleskiEtAl = 6
+        slurryderatemethodReviewBased = 7
     End Enum
 
     Friend Enum SlurryFlowTypeEnum
@@ -3340,6 +3553,9 @@ Friend Module GlobalDeclarations
         SPECIAL_IGNORE = 5
         SPECIAL_OPEN_NEVER_CONTROL = 6
         SPECIAL_NO_INFLOW = 7
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        SPECIAL_BLOCKED = 8
     End Enum
 
     Friend Enum StagStaticTypeEnum
@@ -3397,6 +3613,10 @@ Friend Module GlobalDeclarations
         TankTypeInfinite = 0
         TankTypeFiniteOpen = 1
         TankTypeFiniteClosed = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        tanktypeFiniteClosedPressurized = 3
+        flowSourceTank = 4
     End Enum
 
     Friend Enum TemperatureTypeEnum
@@ -3493,6 +3713,12 @@ Friend Module GlobalDeclarations
         alternateLossMethod3K = 1
         alternateLossMethodEquivLength_English = 2
         alternateLossMethodEquivLength_Metric = 3
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        alternateLossMethodEquivLength = 4
+        alternateLossMethodEquivLengthAlt = 5
+        alternateLossMethodBaldwin = 6
+        alternateLossMethodIdelchik = 7
     End Enum
 
     Friend Enum analysisTypeEnum
@@ -3500,6 +3726,12 @@ Friend Module GlobalDeclarations
         analysisTypeTransientXTS = 2
         analysisTypeTransientWH = 3
         analysisTypeSteadyMOC = 4
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        analysisTimeSeries = 5
+        analysisTransient = 6
+        analysisTypeTransientSimple = 7
+        SS_TRAN_ANALYSIS = 8
     End Enum
 
     Friend Enum annotateEnums
@@ -3529,6 +3761,14 @@ Friend Module GlobalDeclarations
         appNumberTitan = 16
         appNumberPSIM = 18
         appNumberXStream = 20
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        appNumberXStean = 21
+        appNumberResource = 22
+        appNumberClassic = 23
+        appNumberChamber = 24
+        appNumberPropertyTableXlsx = 25
+        appNumberMultiFlash = 26
     End Enum
 
     Friend Enum aps_ans_sizingmodeEnum
@@ -3536,6 +3776,9 @@ Friend Module GlobalDeclarations
         aps_ans_sizingmodeNone = 1
         aps_ans_sizingmodePipeline = 2
         aps_ans_sizingmodeNetwork = 3
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        aps_ans_sizingmodeAlternative = 4
     End Enum
 
     Friend Enum backupEnum
@@ -3584,12 +3827,19 @@ Friend Module GlobalDeclarations
         BBall = 12
         UserDefined = 13
         MaxType = 13
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        TurbulenceCoeff = 14
+        FailModeFullOpen = 15
     End Enum
 
     Public Enum chempakStatusEnum
         chempakUnavailable = 0
         chempakLoaded = 1
         chempakNotNeeded = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        ChempakStatusUnkown = 3
     End Enum
 
     Friend Enum copylevelCopyMeFromDataLevel
@@ -3618,6 +3868,11 @@ Friend Module GlobalDeclarations
         costcalcDoNotCalc = 0
         costcalcPumpEnergy = 1
         costcalcFullCost = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        costcalcmodeOff = 3
+        costcalcSizeAndCalc = 4
+        costcalcOnlyCalc = 5
     End Enum
 
     Friend Enum costreportOutputEnum
@@ -3653,6 +3908,13 @@ Friend Module GlobalDeclarations
         ''' negative values below curvefittypeConstant.
         ''' </summary>
         curvefittypeLast = 3
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        curvefittypePower = 4
+        curvefit = 5
+        curvefittypeRationalPolynomial = 6
+        curvefittypeRawData = 7
+        curvefittypePumpHead = 8
     End Enum
 
     Friend Enum customjctstatusEnum
@@ -3749,6 +4011,9 @@ Friend Module GlobalDeclarations
         diaSolverReduced = 3
         diaANSSized = 4
         diaANSSizedReduced = 5
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        diaTrueDiameter = 6
     End Enum
 
     Friend Enum editEnum
@@ -3769,6 +4034,9 @@ Friend Module GlobalDeclarations
         elbowTypeUserSpecified = 3
         elbowType3K = 4
         elbowTypeEquivLength = 5
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        elbowMitered_Sharp = 6
     End Enum
 
     Friend Enum equivLengthFittingTypeEnum
@@ -3797,6 +4065,10 @@ Friend Module GlobalDeclarations
         equivLengthLossTypeValveSwingCheck = 2
         equivLengthLossTypeValveUser = 3
         equivLengthLossTypeValveMax = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        ELPUserValues = 4
+        equivLengthLossTypeValveCalculateFromPipeData = 5
     End Enum
 
     Friend Enum eventEnum
@@ -3836,6 +4108,12 @@ Friend Module GlobalDeclarations
         eventReservoirTemperature = 33
         eventReservoirGasMass = 34
         eventEnumMax = 34
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        eventUnspecified = 35
+        eventFluidFlow = 36
+        eventUpstreamPressure = 37
+        eventDownstreamPressure = 38
     End Enum
 
     Friend Enum eventStatusEnum
@@ -3865,6 +4143,17 @@ Friend Module GlobalDeclarations
         fluidPropertyPowerLawK = 10
         fluidPropertyPowerLawN = 11
         fluidPropertyMax = 11
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        ConstantProps = 12
+        VariableProps = 13
+        HeatXferSinglePhase = 14
+        HeatXferMultiPhase = 15
+        Pressure_EnthalpyProperty = 16
+        Pressure_DensityProperty = 17
+        fluidPropertyRank = 18
+        fluidPropertyMagneticPolarization = 19
+        fluidPropertyElectricPolarization = 20
     End Enum
 
     Friend Enum fluidVariablePropertiesEnum
@@ -3984,6 +4273,9 @@ Friend Module GlobalDeclarations
         gendebugCPLoad = 13
         gendebugInterCancel = 14
         gendebugLanguage = 15
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        DebugJunctionSpecial1Flag = 16
     End Enum
 
     Friend Enum globalmultEnum
@@ -3998,6 +4290,15 @@ Friend Module GlobalDeclarations
         globalmultAddLossInstallation = 9
         globalmultAddLossMaintenance = 10
         globalmultMax = 10
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        globalmultPipeFrictionFact = 11
+        globalmultValveMaterial = 12
+        globalmultJctShapeFlanged = 13
+        globalmultAddLossTFG = 14
+        globalmultPipeComp = 15
+        globalmultJctComp = 16
+        globalmultPipeComp_AddLoss = 17
     End Enum
 
     Friend Enum gridcellborderEnum
@@ -4068,6 +4369,9 @@ Friend Module GlobalDeclarations
         kSourceUserSpecified = 0
         kSourceMSTDatabase = 1
         kSourceInsulationDatabase = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        ksExternalConvection = 3
     End Enum
 
     Friend Enum languageNames
@@ -4080,6 +4384,9 @@ Friend Module GlobalDeclarations
         Chinese = 6
         SpanishIberian = 7
         UserSpecified = 99
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        SpanishEuropean = 100
     End Enum
 
     Friend Enum logfileTypeEnum
@@ -4115,6 +4422,11 @@ Friend Module GlobalDeclarations
         lossModelCdA = 12
         lossModelReducedPort = 13
         lossModelCdInline = 14
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        lossModelCvArrowX = 15
+        lossModelHL_Equation = 16
+        lossModelResistance = 17
     End Enum
 
     Friend Enum magnitudeValueTypeEnum
@@ -4188,6 +4500,20 @@ Friend Module GlobalDeclarations
         optlevelCostInObjective = 3
         optlevelContinous = 4
         optlevelDiscrete = 5
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        optlevelAll = 6
+        optlevelSizingVariable = 7
+        optlevelConstant = 8
+        optlevelSizingLocked = 9
+        optlevelDiameterMaterialInstallAndMaint = 10
+        optlevelDiameterMaterial = 11
+        optLevelContinuousConstrained = 12
+        optLevelContinuousUnconstrained = 13
+        optlevelSize = 14
+        optlevelSizeAndCost = 15
+        optlevelUse = 16
+        optlevelFullAnalysis = 17
     End Enum
 
     Friend Enum optobjCostTypeEnum
@@ -4203,6 +4529,20 @@ Friend Module GlobalDeclarations
         optobjCostTypePipeFluidWeight = 14
         optobjCostTypeMaxEngineering = 13
         optobjCostTypeLastValue = 14
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        optobjCostType_System_Removal_Rate = 15
+        optobjCostTypeCapital = 16
+        optobjCostTypeSalvage = 17
+        optobjCostTypeOperating = 18
+        objCostJnct = 19
+        objCostAddLoss = 20
+        objCostMinorLoss = 21
+        optobjCoCapital = 22
+        optobjCoConstruct = 23
+        optobjCoOperateMaintain = 24
+        optobjCostTypeSystem = 25
+        optobjCostTypeManufacturing = 26
     End Enum
 
     Friend Enum outgroupEnum
@@ -4236,6 +4576,14 @@ Friend Module GlobalDeclarations
         paramValSteadyState = 6
         paramValDesignAlertMax = 7
         paramValDesignAlertMin = 8
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        paramValAbsoluteMax = 9
+        paramValAbsoluteMin = 10
+        PARAM_Time = 11
+        PARAM_ANIMATION = 12
+        PARAM_ISOVAL = 13
+        PARAM_PROFILE = 14
     End Enum
 
     Friend Enum paramValGradelineEnum
@@ -4308,6 +4656,10 @@ Friend Module GlobalDeclarations
         FreeConvectionHoriz = 1
         FreeConvectionVert = 2
         pipeExtConvectionLast = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        FreeConvection = 3
+        UserSpecified = 4
     End Enum
 
     Friend Enum pipeInsulationPropertyEnum
@@ -4341,6 +4693,12 @@ Friend Module GlobalDeclarations
         pipeMaterialPropertyBulkModulus = 3
         pipeMaterialPropertyPoissonRatio = 4
         pipeMaterialMax = 4
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        pipeMaterialPropertyViscosity = 5
+        pipeMaterialPropertyVaporPressure = 6
+        pipeMaterialPropertySurfaceTension = 7
+        pipeMaterialPropertyF_Theta = 8
     End Enum
 
     Friend Enum pipeResistanceTypeEnum
@@ -4361,6 +4719,9 @@ Friend Module GlobalDeclarations
         pipeRestraintBuriedPipe = 9
         pipeRestraintBuriedPipeEstimated = 10
         pipeRestraintMax = 10
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        pipeRestraintBuriedPipeDetailed = 11
     End Enum
 
     Friend Enum pipeTransOutFileEnum
@@ -4378,6 +4739,10 @@ Friend Module GlobalDeclarations
         pipefillingPhaseInterfaceLiquidGas = 1
         pipefillingPhaseInterfaceGasLiquid = 2
         pipefillingPhaseGas = 3
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        pipefillingPhaseEmpty = 4
+        pipefillingPhaseWholePipeVapor = 5
     End Enum
 
     Friend Enum pipeorientationEnum
@@ -4413,6 +4778,14 @@ Friend Module GlobalDeclarations
         PAT = 4
         CompressorMap = 5
         Cylindrical = 6
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        StandardModels = 7
+        pcProducerGas = 8
+        PumpCategoryCentrifugalCompressor = 9
+        PumpCategoryElectricMotorDrivenWithVFD = 10
+        JOESCompressor = 11
+        VariableSpeed = 12
     End Enum
 
     Friend Enum pumpsumOutputEnum
@@ -4471,6 +4844,11 @@ Friend Module GlobalDeclarations
         pumpsumSpeedRPM = 53
         pumpsumCorrectedSpeed = 54
         pumpsumCorrectedMassFlow = 55
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        psumoutputQFREE = 56
+        psumoutputQACTUAL = 57
+        psumoutputQFREEFRACTION = 58
     End Enum
 
     Friend Enum pumptakeoffConfig
@@ -4494,6 +4872,11 @@ Friend Module GlobalDeclarations
         NoCorrection = 0
         WaterAtSTP = 1
         UserSpecified = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        WaterAtStd = 3
+        SpecifiedCondition = 4
+        DensityOfWater = 5
     End Enum
 
     Friend Enum rtfFlagEnums
@@ -4541,6 +4924,10 @@ Friend Module GlobalDeclarations
         scaletablePower = 3
         scaletableCv = 4
         scaletableMax = 4
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        scaletableCDED = 5
+        scaletableCDVLV = 6
     End Enum
 
     Friend Enum sepTypeEnum
@@ -4553,6 +4940,12 @@ Friend Module GlobalDeclarations
         septypeColon = 6
         septypeNone = 7
         septypeCRLF = 8
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        sepCurlyBrace = 9
+        sepAsteriskOpt = 10
+        sepTypePageMarker = 11
+        sepItemSeparator = 12
     End Enum
 
     Friend Enum simEndTypeEnum
@@ -4572,6 +4965,14 @@ Friend Module GlobalDeclarations
         ''' Equals the last color, so loops up to it cover all six colors.
         ''' </summary>
         sizingColorMax = 5
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        scSized = 6
+        scCostOnly = 7
+        scNotSized = 8
+        scinSizingCSG = 9
+        scDefault = 10
+        scOutput = 11
     End Enum
 
     Friend Enum slrSlurryTypeEnum
@@ -4592,6 +4993,9 @@ Friend Module GlobalDeclarations
         slurrymodeJalbelia = 1
         slurrymodeSettling = 2
         slurrymodeNonSettling = 3
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        slurrymodeAlcoa = 4
     End Enum
 
     Friend Enum slurrymodulesAccessEnum
@@ -4648,6 +5052,9 @@ Friend Module GlobalDeclarations
         specwinUsageDataReview = 3
         specwinUsageCustomJctReview = 4
         specwinUsageNormalNoJump = 5
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        specwinUsageAllSizing = 6
     End Enum
 
     Friend Enum startpulsepakEnum
@@ -4660,6 +5067,15 @@ Friend Module GlobalDeclarations
         statusUndefined = 0
         statusDefined = 1
         statusBoth = 2
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        StatusClosedCV = 3
+        StatusOpen = 4
+        StatusReliefValveOperating = 5
+        Isolated = 6
+        PartOfApprovedLoop = 7
+        PartOfUnapprovedLoop = 8
+        statusUsed = 9
     End Enum
 
     ''' <summary>
@@ -4771,6 +5187,10 @@ Friend Module GlobalDeclarations
         transFilePipeFillDrainLiquidPercentage = 56
         transFilePipeFillDrainLiquidVolume = 57
         transFilePipeLast = 57
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        TransFilePipeSTPDensity = 58
+        TransFilePipeNormalDensity = 59
     End Enum
 
     Friend Enum transJctOutEnum
@@ -4974,6 +5394,9 @@ Friend Module GlobalDeclarations
         visualreportModeAnnotate = 2
         visualreportModeAnnotationMove = 3
         visualreportModePan = 4
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        visualreportModeSizeAnnotation = 5
     End Enum
 
     Friend Enum wavespeedType

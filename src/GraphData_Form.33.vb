@@ -34,6 +34,12 @@ Partial Class GraphData_Form
         ''' </summary>
         formusageGraphMax = formusageForceFrequencyData
         formusageAll
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        formusageGraphPumpCurve = 13
+        SimpleGraph = 14
+        formusageGraphGroup = 15
+        formusageNotvisible = 16
     End Enum
 
     Friend Structure JctInfo

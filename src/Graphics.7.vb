@@ -378,7 +378,7 @@ NextPipeIndex:
 
                 ' Math.Max maps the -1 "no match" result to index 1, so the lookup stays in range.
                 ' The operator shows ">" only when the stored operator is -1, and "<" otherwise.
-                If DRMgr.ConstraintOperator(Math.Max(ConstraintOperator, 1)) <> -1 Then
+                If DRMgr.ConstraintMinMax(Math.Max(ConstraintOperator, 1)) <> -1 Then
                     ConstraintOperatorText = "<"
                 Else
                     ConstraintOperatorText = ">"

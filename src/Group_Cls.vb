@@ -18,6 +18,14 @@ Friend Class Group_Cls
         grouptypeMaxCostCVMaterial = 6
         grouptypeMaxCostCVInstall = 7
         grouptypeMaxCostCVMaint = 8
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        grouptypeHeatLossNodes = 9
+        grouptypeSourceNodes = 10
+        grouptypeSinkNodes = 11
+        grouptypePressureNodes = 12
+        grouptypeDeadEndNodes = 13
+        None = 14
     End Enum
 
     Friend GroupName As String
@@ -720,12 +728,12 @@ Friend Class Group_Cls
             Do Until KeepGoing
                 Pipes = 0
                 For Index2 = 1 To JctObj(jct).NumberOfPipes
-                    JctPipeLinkTag = JctObj(jct).get_PipeIndexSigned(Index2)
+                    JctPipeLinkTag = JctObj(jct).PipeIndexSigned(Index2)
                     ' Membership is tested by pipe number (tag), while the arrays are addressed by
                     ' pipe index.
-                    If JctPipeLinkTag > 0 AndAlso IsPipeInGroup(Math.Abs(JctObj(jct).get_PipeNumber(Index2))) Then
+                    If JctPipeLinkTag > 0 AndAlso IsPipeInGroup(Math.Abs(JctObj(jct).PipeNumber(Index2))) Then
                         Pipes += 1
-                        PipeIndex = JctObj(jct).get_PipeIndex(Index2)
+                        PipeIndex = JctObj(jct).PipeIndex(Index2)
                         SprayListIDFlowingTroughPipe(PipeIndex).Add(Index)
                         JctIndexToSprayListIDMap(jct) = PipeIndex
                     End If

@@ -22,15 +22,15 @@ Partial Module ImpulseImport
                 ' before the depth field.
                 For I = 1 To .NumJctTypePipes
                     GetSingleData(DataString, IPos, SepType, ReadSngl, ErrFlag)
-                    .set_K_In(I, ReadSngl)
+                    .K_In(I) = ReadSngl
                     GetSingleData(DataString, IPos, SepType, ReadSngl, ErrFlag)
-                    .set_K_Out(I, ReadSngl)
+                    .K_Out(I) = ReadSngl
                     GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                    .set_LossType(I, ReadInt)
+                    .LossType(I) = ReadInt
                     GetSingleData(DataString, IPos, SepType, ReadSngl, ErrFlag)
-                    .set_R_D(I, ReadSngl)
+                    .R_D(I) = ReadSngl
                     GetSingleData(DataString, IPos, SepType, ReadSngl, ErrFlag)
-                    .set_PipeDepthElev(I, ReadSngl)
+                    .PipeDepthElev(I) = ReadSngl
                 Next I
             End If
 
@@ -68,9 +68,9 @@ Partial Module ImpulseImport
             'Transient Repeat Flags
             GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
             ' Any non-zero integer counts as True, so 2 or -1 also turn repeat on.
-            .set_RepeatTransient(0, ReadInt <> 0)
+            .RepeatTransient(0) = ReadInt <> 0
             GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-            .set_RepeatTransient(1, ReadInt <> 0)
+            .RepeatTransient(1) = ReadInt <> 0
 
             GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
             .AbsoluteTime = ReadInt
@@ -86,30 +86,30 @@ Partial Module ImpulseImport
                 ElseIf ReadInt = 21 Then
                     ReadInt = 27
                 End If
-                .set_EventParameter(I, ReadInt)
+                .EventParameter(I) = ReadInt
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventOperator(I, ReadInt)
+                .EventOperator(I) = ReadInt
                 GetSingleData(DataString, IPos, SepType, ReadSngl, ErrFlag)
-                .set_EventValue(I, ReadSngl)
+                .EventValue(I) = ReadSngl
                 GetStringData(DataString, IPos, SepType, ReadString, ErrFlag, True)
-                .set_EventValueUnits(I, ReadString)
+                .EventValueUnits(I) = ReadString
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventFirstLocation(I, ReadInt)
+                .EventFirstLocation(I) = ReadInt
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventFirstObject(I, ReadInt)
+                .EventFirstObject(I) = ReadInt
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventSecondLocation(I, ReadInt)
+                .EventSecondLocation(I) = ReadInt
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventSecondObject(I, ReadInt)
+                .EventSecondObject(I) = ReadInt
             Next I
 
             ' Each data set is cleared and then parsed, set 0 before set 1, in the order they
             ' appear in the string. The Tank clear passes a third argument of 1 that the Spray
             ' clear does not.
             .ClearAllTransientData(0, False, 1)
-            .Item(0).ParseDataSetData(DataString, IPos, True)
+            .TransientData(0).ParseDataSetData(DataString, IPos, True)
             .ClearAllTransientData(1, False, 1)
-            .Item(1).ParseDataSetData(DataString, IPos, True)
+            .TransientData(1).ParseDataSetData(DataString, IPos, True)
 
         End With
 
@@ -252,7 +252,7 @@ Partial Module ImpulseImport
             ' negative count none are read, and the next read takes FlowArea.
             For I = 0 To .NumCurveFitConsts - 1
                 GetSingleData(DataString, IPos, SepType, ReadSngl, ErrFlag)
-                .set_CurveFitConstant(I, ReadSngl)
+                .CurveFitConstant(I) = ReadSngl
             Next I
             GetSingleData(DataString, IPos, SepType, ReadSngl, ErrFlag)
             .FlowArea = ReadSngl
@@ -276,9 +276,9 @@ Partial Module ImpulseImport
             'Transient Repeat Flags
             GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
             ' Any non-zero integer means True.
-            .set_RepeatTransient(0, ReadInt <> 0)
+            .RepeatTransient(0) = ReadInt <> 0
             GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-            .set_RepeatTransient(1, ReadInt <> 0)
+            .RepeatTransient(1) = ReadInt <> 0
 
             GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
             .AbsoluteTime = ReadInt
@@ -293,28 +293,28 @@ Partial Module ImpulseImport
                 ElseIf ReadInt = 21 Then
                     ReadInt = 27
                 End If
-                .set_EventParameter(I, ReadInt)
+                .EventParameter(I) = ReadInt
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventOperator(I, ReadInt)
+                .EventOperator(I) = ReadInt
                 GetSingleData(DataString, IPos, SepType, ReadSngl, ErrFlag)
-                .set_EventValue(I, ReadSngl)
+                .EventValue(I) = ReadSngl
                 GetStringData(DataString, IPos, SepType, ReadString, ErrFlag, True)
-                .set_EventValueUnits(I, ReadString)
+                .EventValueUnits(I) = ReadString
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventFirstLocation(I, ReadInt)
+                .EventFirstLocation(I) = ReadInt
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventFirstObject(I, ReadInt)
+                .EventFirstObject(I) = ReadInt
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventSecondLocation(I, ReadInt)
+                .EventSecondLocation(I) = ReadInt
                 GetIntegerData(DataString, IPos, SepType, ReadInt, ErrFlag)
-                .set_EventSecondObject(I, ReadInt)
+                .EventSecondObject(I) = ReadInt
             Next I
 
             ' Clear then parse for set 0 and then set 1, matching their order in the string.
             .ClearAllTransientData(0, False)
-            .Item(0).ParseDataSetData(DataString, IPos, True)
+            .TransientData(0).ParseDataSetData(DataString, IPos, True)
             .ClearAllTransientData(1, False)
-            .Item(1).ParseDataSetData(DataString, IPos, True)
+            .TransientData(1).ParseDataSetData(DataString, IPos, True)
 
         End With
 

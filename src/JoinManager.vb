@@ -47,6 +47,9 @@ Module JoinPipes
             AutoJoinable
             JoinableWithDataLoss
             NotJoinable
+            ' Names the code uses for which no stored value is known: numbered after the last
+            ' member, so they match no value stored or compared elsewhere.
+            Joinable = 4
         End Enum
 
         ''' <summary>

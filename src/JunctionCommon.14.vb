@@ -37,7 +37,7 @@ Partial Friend Class JunctionCommon
 		NewClosedCount = 0
 		' Tees and three-way valves keep fixed slots 1 to 3, so the matching slot is cleared and
 		' later slots are not moved.
-		If JctType = enumJunctionType.elemTeeWye Or JctType = enumJunctionType.elemThreeWayValve Then
+		If JctType = JunctionTypeEnum.TEE_AND_WYE Or JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
 
 			'TeeWye - Set the appropriate pipe tag to 0 and return
 
@@ -100,7 +100,7 @@ Partial Friend Class JunctionCommon
 				End If
 
 				' Counts the remaining branch pipes that are closed.
-				If JctType = enumJunctionType.elemBranch Then
+				If JctType = JunctionTypeEnum.BRANCH Then
 					If System.Math.Abs(mvarPipeNumber(ListIndex)) = System.Math.Abs(PipeTag) Or mvarPipeNumber(ListIndex) = 0 Then
 						'do nothing
 					Else
@@ -197,7 +197,7 @@ Partial Friend Class JunctionCommon
 
 		SomethingChanged = False
 
-		If JctType = enumJunctionType.elemTeeWye Or JctType = enumJunctionType.elemThreeWayValve Then
+		If JctType = JunctionTypeEnum.TEE_AND_WYE Or JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
 			'pipe array only uses 1 through 3
 			ReDim HoldPipeNumber(3)
 			For ListIndex = 1 To 3
@@ -382,9 +382,9 @@ NextPipeTag:
 		' connecting pipe's ID units.
 		Select Case JctType
 			' The type is not known yet, so nothing is converted.
-			Case enumJunctionType.elemNone
+			Case JunctionTypeEnum.None
 				'unconnected pipe not done yet, so JctType hasn't been determined
-			Case enumJunctionType.elemAreaChange, enumJunctionType.elemElbow, enumJunctionType.elemValve, enumJunctionType.elemCheckValve, enumJunctionType.elemOrifice, enumJunctionType.elemVenturi, enumJunctionType.elemScreen, enumJunctionType.elemHeatExch, enumJunctionType.elemGenComp, enumJunctionType.elemReliefValve
+			Case JunctionTypeEnum.AREA_CHANGE, JunctionTypeEnum.ELBOW, JunctionTypeEnum.VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.ORIFICE, JunctionTypeEnum.VENTURI, JunctionTypeEnum.SCREEN_LOSS, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.GENCOMP, JunctionTypeEnum.RELIEF_VALVE
 				'Reduced diameters are no longer offered.  So all reduced base areas are replaced with Output area
 
 				Dim nValue As Single
@@ -432,52 +432,52 @@ NextPipeTag:
 		mvarInternalType = Nothing
 
 		Select Case JctType
-			Case enumJunctionType.elemNone
-			Case enumJunctionType.elemAreaChange
+			Case JunctionTypeEnum.None
+			Case JunctionTypeEnum.AREA_CHANGE
 				mvarAreaChange = Nothing
-			Case enumJunctionType.elemBranch
+			Case JunctionTypeEnum.BRANCH
 				mvarBranch = Nothing
-			Case enumJunctionType.elemCheckValve
+			Case JunctionTypeEnum.CHECK_VALVE
 				mvarCheckValve = Nothing
-			Case enumJunctionType.elemControlValve
+			Case JunctionTypeEnum.CONTROL_VALVE
 				mvarControlValve = Nothing
-			Case enumJunctionType.elemDeadEnd
+			Case JunctionTypeEnum.DEAD_END
 				mvarDeadEnd = Nothing
-			Case enumJunctionType.elemElbow
+			Case JunctionTypeEnum.ELBOW
 				mvarElbow = Nothing
-			Case enumJunctionType.elemFlowKnown
+			Case JunctionTypeEnum.FLOW_KNOWN
 				mvarFlowKnown = Nothing
-			Case enumJunctionType.elemGenComp
+			Case JunctionTypeEnum.GENCOMP
 				mvarGenComp = Nothing
-			Case enumJunctionType.elemHeatExch
+			Case JunctionTypeEnum.HEAT_EXCH
 				mvarHeatExch = Nothing
-			Case enumJunctionType.elemOrifice
+			Case JunctionTypeEnum.ORIFICE
 				mvarOrifice = Nothing
-			Case enumJunctionType.elemPressureKnown
+			Case JunctionTypeEnum.PRESSURE_KNOWN
 				mvarPressureKnown = Nothing
-			Case enumJunctionType.elemPump
+			Case JunctionTypeEnum.PUMP
 				mvarPump = Nothing
-			Case enumJunctionType.elemReliefValve
+			Case JunctionTypeEnum.RELIEF_VALVE
 				mvarReliefValve = Nothing
-			Case enumJunctionType.elemScreen
+			Case JunctionTypeEnum.SCREEN_LOSS
 				mvarScreen = Nothing
-			Case enumJunctionType.elemSeparator
+			Case JunctionTypeEnum.SEPARATOR_JCT
 				mvarSeparator = Nothing
-			Case enumJunctionType.elemSpray
+			Case JunctionTypeEnum.SPRAY
 				mvarSpray = Nothing
-			Case enumJunctionType.elemTank
+			Case JunctionTypeEnum.TANK
 				mvarTank = Nothing
-			Case enumJunctionType.elemTeeWye
+			Case JunctionTypeEnum.TEE_AND_WYE
 				mvarTeeWye = Nothing
-			Case enumJunctionType.elemThreeWayValve
+			Case JunctionTypeEnum.THREE_WAY_VALVE
 				mvarThreeWayValve = Nothing
-			Case enumJunctionType.elemValve
+			Case JunctionTypeEnum.VALVE
 				mvarValve = Nothing
-			Case enumJunctionType.elemVenturi
+			Case JunctionTypeEnum.VENTURI
 				mvarVenturi = Nothing
 		End Select
 
-		JctType = enumJunctionType.elemNone
+		JctType = JunctionTypeEnum.None
 
 	End Sub
 
@@ -510,7 +510,7 @@ NextPipeTag:
 
 			' Fixed-slot tees and three-way valves, full two-pipe junctions and single pipes take
 			' the new tag in place with no reordering.
-			If JctType = enumJunctionType.elemTeeWye Or JctType = enumJunctionType.elemThreeWayValve Then
+			If JctType = JunctionTypeEnum.TEE_AND_WYE Or JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
 				mvarPipeNumber(PipeIndex) = OldPipeIsNegative * NewPipeTag
 			ElseIf mvarMaxNumPipes = 2 And mvarNumberOfPipes = 2 Then
 				mvarPipeNumber(PipeIndex) = OldPipeIsNegative * NewPipeTag
@@ -575,89 +575,89 @@ NextPipeTag:
 		JctType = CustomJct.JctType
 
 		Select Case JctType
-			Case enumJunctionType.elemNone
+			Case JunctionTypeEnum.None
 
-			Case enumJunctionType.elemBranch
+			Case JunctionTypeEnum.BRANCH
 				mvarBranch = CustomJct.InternalJctObj
 				mvarInternalType = mvarBranch
 
-			Case enumJunctionType.elemTank
+			Case JunctionTypeEnum.TANK
 				mvarTank = CustomJct.InternalJctObj
 				mvarInternalType = mvarTank
 
-			Case enumJunctionType.elemFlowKnown
+			Case JunctionTypeEnum.FLOW_KNOWN
 				mvarFlowKnown = CustomJct.InternalJctObj
 				mvarInternalType = mvarFlowKnown
 
-			Case enumJunctionType.elemPressureKnown
+			Case JunctionTypeEnum.PRESSURE_KNOWN
 				mvarPressureKnown = CustomJct.InternalJctObj
 				mvarInternalType = mvarPressureKnown
 
-			Case enumJunctionType.elemAreaChange
+			Case JunctionTypeEnum.AREA_CHANGE
 				mvarAreaChange = CustomJct.InternalJctObj
 				mvarInternalType = mvarAreaChange
 
-			Case enumJunctionType.elemElbow
+			Case JunctionTypeEnum.ELBOW
 				mvarElbow = CustomJct.InternalJctObj
 				mvarInternalType = mvarElbow
 
-			Case enumJunctionType.elemTeeWye
+			Case JunctionTypeEnum.TEE_AND_WYE
 				mvarTeeWye = CustomJct.InternalJctObj
 				mvarInternalType = mvarTeeWye
 
-			Case enumJunctionType.elemValve
+			Case JunctionTypeEnum.VALVE
 				mvarValve = CustomJct.InternalJctObj
 				mvarInternalType = mvarValve
 
-			Case enumJunctionType.elemControlValve
+			Case JunctionTypeEnum.CONTROL_VALVE
 				mvarControlValve = CustomJct.InternalJctObj
 				mvarInternalType = mvarControlValve
 
-			Case enumJunctionType.elemCheckValve
+			Case JunctionTypeEnum.CHECK_VALVE
 				mvarCheckValve = CustomJct.InternalJctObj
 				mvarInternalType = mvarCheckValve
 
-			Case enumJunctionType.elemDeadEnd
+			Case JunctionTypeEnum.DEAD_END
 				mvarDeadEnd = CustomJct.InternalJctObj
 				mvarInternalType = mvarDeadEnd
 
-			Case enumJunctionType.elemOrifice
+			Case JunctionTypeEnum.ORIFICE
 				mvarOrifice = CustomJct.InternalJctObj
 				mvarInternalType = mvarOrifice
 
-			Case enumJunctionType.elemVenturi
+			Case JunctionTypeEnum.VENTURI
 				mvarVenturi = CustomJct.InternalJctObj
 				mvarInternalType = mvarVenturi
 
-			Case enumJunctionType.elemScreen
+			Case JunctionTypeEnum.SCREEN_LOSS
 				mvarScreen = CustomJct.InternalJctObj
 				mvarInternalType = mvarScreen
 
-			Case enumJunctionType.elemHeatExch
+			Case JunctionTypeEnum.HEAT_EXCH
 				mvarHeatExch = CustomJct.InternalJctObj
 				mvarInternalType = mvarHeatExch
 
-			Case enumJunctionType.elemSpray
+			Case JunctionTypeEnum.SPRAY
 				mvarSpray = CustomJct.InternalJctObj
 				mvarInternalType = mvarSpray
 
-			Case enumJunctionType.elemPump
+			Case JunctionTypeEnum.PUMP
 				mvarPump = CustomJct.InternalJctObj
 				mvarInternalType = mvarPump
 
-			Case enumJunctionType.elemGenComp
+			Case JunctionTypeEnum.GENCOMP
 				mvarGenComp = CustomJct.InternalJctObj
 				mvarInternalType = mvarGenComp
 
-			Case enumJunctionType.elemReliefValve
+			Case JunctionTypeEnum.RELIEF_VALVE
 				mvarReliefValve = CustomJct.InternalJctObj
 				mvarInternalType = mvarReliefValve
 
-			Case enumJunctionType.elemSeparator
+			Case JunctionTypeEnum.SEPARATOR_JCT
 				mvarSeparator = CustomJct.InternalJctObj
 				mvarInternalType = mvarSeparator
 
-			Case enumJunctionType.elemThreeWayValve
+			Case JunctionTypeEnum.THREE_WAY_VALVE
 				mvarThreeWayValve = CustomJct.InternalJctObj
 				mvarInternalType = mvarThreeWayValve
 

@@ -454,7 +454,7 @@ Partial Public Class LibraryBrowser_UC
                         ' that are not connected, the nodes stay unchecked.
                         If cont <> ContentType.Other Then
                             If ConnectedLibraries.ContainsKey(.Nodes(Description).Name) Then
-                                If ConnectedLibraries(.Nodes(Description).Name).IsCheckedByPropIdx(GetDBFieldTypeFromNodeData(myNodeContentInfo)) Then
+                                If ConnectedLibraries(.Nodes(Description).Name).IsDBFieldConnected(GetDBFieldTypeFromNodeData(myNodeContentInfo)) Then
                                     .Nodes(Description).Nodes.Item(GetContentTypeText(cont) & "s").Checked = True
                                 Else
                                     .Nodes(Description).Nodes.Item(GetContentTypeText(cont) & "s").Checked = False

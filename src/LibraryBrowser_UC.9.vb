@@ -87,6 +87,9 @@ Partial Public Class LibraryBrowser_UC
         Insulation
         Fitting
         Other
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        Cost = 8
     End Enum
 
     Private Enum NodeType

@@ -470,6 +470,12 @@ Partial Friend Class MessageMgr
         ''' Enum.GetValues also lists the value twice.
         ''' </summary>
         maxEnum = FillingDrainingMultipleGasBubblesAtStation
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        MSG_LAST = 347
+        WARN_SPL = 348
+        cmmnOREAR = 349
+        TurbEnFricATKFButLamFricDB = 350
     End Enum
 #End Region
 

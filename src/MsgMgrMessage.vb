@@ -23,6 +23,11 @@ Friend Class MsgMgrMessage
         Normal
         SingleUse
         MultiObj
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        mtBadForm = 3
+        mtSmoothForm = 4
+        mtSmoothFormFixed = 5
     End Enum
 
     Friend msgFragments As List(Of messageFragment) = New List(Of messageFragment)

@@ -29,6 +29,9 @@ Partial Module Optimization_Mod
     ''' This is an alias of costperTimeperMass (12), not a separate cost type.
     ''' </summary>
     costperMax = 12
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      costperInvalid = 13
   End Enum
   'Cost Database Setting types
   Friend Enum costsettingtypeEnum
@@ -137,6 +140,28 @@ Partial Module Optimization_Mod
     ''' With members numbered from 1, LastEnumMember also equals the count: 29 members, so it is 29.
     ''' </summary>
     LastEnumMember = DOTCtrlDiscMultOnAdditionalIter
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      DOTCtrlDelOBJ1 = 30
+      DOTCtrlDelX = 31
+      DOTCtrlMU = 32
+      DOTCtrlEPS = 33
+      DOTCtrlSizingDelS = 34
+      DOTCtrlSizingDelX = 35
+      DOTCtrlIPKM = 36
+      DOTCtrlDelS = 37
+      DOTCtrlDelOBJ2 = 38
+      DOTCtrlSCAL = 39
+      DOTCtrlALM = 40
+      DOTCtrlCP1 = 41
+      DOTCtrlSNIFT = 42
+      DOTCtrlKSTART = 43
+      DOTCtrlDelCT = 44
+      DOTCtrlRS = 45
+      DOTCtrlTHETAS = 46
+      DOTCtrlPHI = 47
+      DOTCtrlNLCV = 48
+      DOTCtrlNOBJ = 49
   End Enum
   'GA Control
   Friend Enum GACtrlEnum
@@ -161,6 +186,9 @@ Partial Module Optimization_Mod
     ''' Numbered from 1 like the DOT enum: 17 members, so LastEnumMember is 17.
     ''' </summary>
     LastEnumMember = GACtrlViolatedTolDesignReqScaleFactor
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      GACtrlICAUTO = 18
   End Enum
   'PS Control
   Friend Enum PSCtrlEnum
@@ -313,6 +341,10 @@ Partial Module Optimization_Mod
     DesReqsJcts
     DesReqsPmps
     DesReqsValves
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      DesReqsComp = 4
+      DesReqsCV = 5
   End Enum
 #End Region
 #Region "Not (yet) used"
@@ -338,6 +370,10 @@ Partial Module Optimization_Mod
     tableUsageNone = 0
     tableUsageMultiplier = 1
     tableUsageCost = 2
+      ' Names the code uses for which no stored value is known: numbered after the last
+      ' member, so they match no value stored or compared elsewhere.
+      tableUsageSizeScale = 3
+      tableUsageFlowScale = 4
   End Enum
 #End Region
 #Region "Generic Data"

@@ -812,6 +812,64 @@ DefaultHandler:
         MessageManager.saveMsgs(mvarMsgMgrArchiveLines)
     End Sub
 
+    ''' <summary>
+    ''' The reverse of ArchiveData: puts archive set SetNumber back into the solver legs, the
+    ''' junctions, pipes and GSC objects and the general run data. UnarchiveLegsOnly restores the
+    ''' legs alone. Messages are restored by UnarchiveMessages.
+    ''' </summary>
+    Friend Sub UnarchiveData(ByRef SetNumber As Integer, Optional ByRef UnarchiveLegsOnly As Boolean = False)
+        If EXE_Mode Then On Error GoTo DefaultHandler
+        Dim i As Integer
+        ' A set that was never archived leaves the model as it is.
+        If SetNumber < 1 Or SetNumber > mvarNumArchiveSets Then Exit Sub
+
+        For i = 1 To mvarNumArchiveLegs
+            Call UnarchiveLegData(i, New StringBuilder(mvarLegArchiveData(i, SetNumber)))
+        Next i
+        If UnarchiveLegsOnly Then Exit Sub
+
+        For i = 1 To mvarNumArchiveJcts
+            JctObj(i).UnarchiveOutput(mvarJctArchiveData(i, SetNumber))
+        Next i
+        For i = 1 To mvarNumArchivePipes
+            PipeObj(i).UnarchiveOutput(mvarPipeArchiveData(i, SetNumber))
+        Next i
+        For i = 1 To mvarNumArchiveOptPipes
+            PipeObj(i).UnarchiveOptimizationOutput(mvarOptPipeArchiveData(i, SetNumber))
+        Next i
+        For i = 1 To mvarNumArchiveCostJcts
+            JctObj(i).UnarchiveCostOutput(mvarCostJctArchiveData(i, SetNumber))
+        Next i
+        For i = 1 To mvarNumArchiveCostPipes
+            PipeObj(i).UnarchiveCostOutput(mvarCostPipeArchiveData(i, SetNumber))
+        Next i
+
+        UnarchiveGSCVariableData(SetNumber)
+        For i = 1 To mvarNumArchiveGSCGoals
+            GSCManager.GoalObj(i).UnarchiveOutput(mvarGSCGoalArchiveData(i, SetNumber))
+        Next i
+
+        Call UnarchiveGeneralInfo(1, New StringBuilder(mvarGeneralDataArchive(SetNumber)))
+        Call UnarchiveGeneralInfo(2, New StringBuilder(mvarSpecialValveChange(SetNumber)))
+        If IsAutomatedSizingUsedAny() Then Call UnarchiveGeneralInfo(3, New StringBuilder(mvarGenOptDataArchive(SetNumber)))
+
+        Exit Sub
+DefaultHandler:
+        Outputlog(ToString() & " (clsScenario:UnarchiveData Method) " & ErrorToString())
+    End Sub
+
+    ''' <summary>
+    ''' Puts the GSC variable output of archive set SetNumber back into the GSC variables. Nothing
+    ''' is done when GSC data was not archived (count 0).
+    ''' </summary>
+    Friend Sub UnarchiveGSCVariableData(ByVal SetNumber As Integer)
+        Dim i As Integer
+        If SetNumber < 1 Or SetNumber > mvarNumArchiveSets Then Exit Sub
+        For i = 1 To mvarNumArchiveGSCVariables
+            GSCManager.VariableObj(i).UnarchiveOutput(mvarGSCVariableArchiveData(i, SetNumber))
+        Next i
+    End Sub
+
 #End Region
 
 End Class

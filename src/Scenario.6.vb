@@ -283,7 +283,7 @@ Partial Friend Class Scenario
                 ' If the scenario holds its own entry for this parent junction, that entry wins: a
                 ' "DELETED" prefix drops the junction, and any other entry is merged into the
                 ' parent data. If there is no entry, the parent string is used unchanged.
-                ScenarioID = FindObjIndexInScenarioList(ObjectType.eJunction, dummy_ID, 0, False)
+                ScenarioID = FindObjIndexInScenarioList(1, dummy_ID, 0, False)
                 If ScenarioID > -1 Then
                     JctString = mvarScenarioJctDataList(ScenarioID)
                     If JctString.StartsWith("DELETED") Then
@@ -357,7 +357,7 @@ Partial Friend Class Scenario
                 Dim dummy_ID As Integer
                 Dim dummy_Name As String
                 ComponentData.ScenarioMgr.GetParentPipeInfo(i, dummy_ID, dummy_Name)
-                ScenarioID = FindObjIndexInScenarioList(ObjectType.ePipe, dummy_ID, 0, False)
+                ScenarioID = FindObjIndexInScenarioList(2, dummy_ID, 0, False)
                 If ScenarioID > -1 Then    'parent loaded into scenario, use it!
                     PipeString = mvarScenarioPipeDataList(ScenarioID)
                     If PipeString.StartsWith("DELETED") Then

@@ -533,5 +533,55 @@ Partial Class SizingConfigPanel_Form
         BTN_Redo.Enabled = UndoRedoManager.NumRedoSets(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing) > 0
     End Sub
 
+    ''' <summary>
+    ''' Opens a sizing step by checking its button, as BTN_SizingLevel_Click does.
+    ''' </summary>
+    Friend Sub SetPanel(ByVal Panel As sizingpanelButtonsEnum)
+        PNL_SizingButtonPanel.Buttons.Item(Panel).Properties.Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' Undo dropdown entry: UserData holds how many sizing action sets to undo.
+    ''' </summary>
+    Friend Sub MNU_Undo_SubItemClick(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+        UndoRedoManager.UndoActionSet(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing, CType(CType(e.Item, AFTBarButtonItem).UserData, Integer))
+        CheckForEnableUndo()
+    End Sub
+
+    ''' <summary>
+    ''' Redo dropdown entry: UserData holds how many sizing action sets to redo.
+    ''' </summary>
+    Friend Sub MNU_Redo_SubItemClick(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+        UndoRedoManager.RedoActionSet(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing, CType(CType(e.Item, AFTBarButtonItem).UserData, Integer))
+        CheckForEnableUndo()
+    End Sub
+
+    ''' <summary>
+    ''' The Tools menu item toggles the current page's lock, so its text offers the opposite of the
+    ''' lock button's state.
+    ''' </summary>
+    Friend Sub RefreshMenuLockText()
+        FORMMenus.tb_Tools_SizingLockCurrent.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, If(BTN_Lock.Down, "Unlock Panel", "Lock Panel"))
+    End Sub
+
+    ''' <summary>
+    ''' Commits an edit still open in the design requirements grid, so its value is stored before
+    ''' the sizing data is read.
+    ''' </summary>
+    Friend Sub FinalizeDesignRequirements()
+        Dim DesignReqs() As Control = SplitContainerControl1.Panel1.Controls.Find("SizingDesignRequirements_UC", True)
+        If DesignReqs.Length > 0 Then CType(DesignReqs(0), SizingDesignRequirements_UC).GRD_DesignRequirements.FinishEditing()
+    End Sub
+
+    ''' <summary>
+    ''' After a model load the panel starts again on the objective step and reloads it for the new
+    ''' model; the undo buttons follow the new model's lists.
+    ''' </summary>
+    Friend Sub ResetSizingPanelOnLoad()
+        PreviousButton = sizingpanelButtonsEnum.sizingpanelObjective
+        CurrentButton = sizingpanelButtonsEnum.sizingpanelObjective
+        ReloadActiveSizingPanel(WorkspaceSizingChangeEnum.workspaceJctAndPipeChanged)
+        CheckForEnableUndo()
+    End Sub
 
 End Class

@@ -1,17 +1,17 @@
 Partial Class SizingConfigPanel_Form
 
     ''' <summary>
-    ''' Pages of the sizing panel, one per button.
+    ''' Pages of the sizing panel; each value is the index of its button (and its Tag), set in Load.
     ''' </summary>
     Friend Enum sizingpanelButtonsEnum
         sizingpanelObjective = 0
-        sizingpanelDesignRequirements = 1
+        sizingpanelSizeCostAssignments = 1
         sizingpanelCandidateSets = 2
-        sizingpanelDependentDesignCases = 3
+        sizingpanelDesignRequirements = 3
         sizingpanelCostDB = 4
-        sizingpanelSizeCostAssignments = 5
-        sizingpanelSizingMethod = 6
-        sizingpanelSummary = 7
+        sizingpanelSizingMethod = 5
+        sizingpanelDependentDesignCases = 6
+        sizingpanelSummary = 8
     End Enum
 
     ''' <summary>

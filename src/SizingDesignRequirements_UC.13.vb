@@ -68,6 +68,9 @@ Partial Friend Class SizingDesignRequirements_UC
     Private Enum ApplyGridParentRowTypeEnum
         ParentRowCSG = 0
         ParentRowDDC = 1
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        ParentRowPipe = 2
     End Enum
 
     ''' <summary>

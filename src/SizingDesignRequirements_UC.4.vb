@@ -29,7 +29,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     ' the label column. Cols - 1 must not exceed the number of sets.
                     For i = 1 To .Cols - 1
                         GridHeader = Optimization_Mod.PipeConstraints.ConstraintSet(i).SetName
-                        ConstraintPriority = Optimization_Mod.PipeConstraints.ConstraintSet(i).Priority(1)
+                        ConstraintPriority = Optimization_Mod.PipeConstraints.ConstraintSet(i).ConstraintIndex(1)
                         ' A value of Single.MinValue marks a set with no defined limit. Such a set
                         ' gets the "Undefined" header in the Else branch instead of a comparison
                         ' and value.
@@ -43,7 +43,7 @@ Partial Friend Class SizingDesignRequirements_UC
                             ' The comparison sign is looked up by the set's priority, not by its
                             ' column. A result of -1 shows ">", 1 shows "<", and any other result
                             ' shows no sign.
-                            Select Case Optimization_Mod.PipeConstraints.DesignConstraintComparison(ConstraintPriority)
+                            Select Case Optimization_Mod.PipeConstraints.ConstraintMinMax(ConstraintPriority)
                                 Case -1
                                     ConstraintComparison = "> "
                                 Case 1
@@ -80,7 +80,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, 0, 0, 0)
                     For i = 1 To .Cols - 1
                         GridHeader = Optimization_Mod.PumpConstraints.ConstraintSet(i).SetName
-                        ConstraintPriority = Optimization_Mod.PumpConstraints.ConstraintSet(i).Priority(1)
+                        ConstraintPriority = Optimization_Mod.PumpConstraints.ConstraintSet(i).ConstraintIndex(1)
                         If Optimization_Mod.PumpConstraints.ConstraintSet(i).ConstraintValue(1) <> Single.MinValue Then
                             ConstraintValue = CommonStrings.ToSTR(Optimization_Mod.PumpConstraints.ConstraintSet(i).ConstraintValue(1))
                             If (Optimization_Mod.PumpConstraints.ConstraintSet(i).ConstraintUnits(1) = "None") Then
@@ -88,7 +88,7 @@ Partial Friend Class SizingDesignRequirements_UC
                             Else
                                 ConstraintUnits = Optimization_Mod.PumpConstraints.ConstraintSet(i).ConstraintUnits(1)
                             End If
-                            Select Case Optimization_Mod.PumpConstraints.DesignConstraintComparison(ConstraintPriority)
+                            Select Case Optimization_Mod.PumpConstraints.ConstraintMinMax(ConstraintPriority)
                                 Case -1
                                     ConstraintComparison = "> "
                                 Case 1
@@ -116,7 +116,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, 0, 0, 0)
                     For i = 1 To .Cols - 1
                         GridHeader = Optimization_Mod.CVConstraints.ConstraintSet(i).SetName
-                        ConstraintPriority = Optimization_Mod.CVConstraints.ConstraintSet(i).Priority(1)
+                        ConstraintPriority = Optimization_Mod.CVConstraints.ConstraintSet(i).ConstraintIndex(1)
                         If Optimization_Mod.CVConstraints.ConstraintSet(i).ConstraintValue(1) <> Single.MinValue Then
                             ConstraintValue = CommonStrings.ToSTR(Optimization_Mod.CVConstraints.ConstraintSet(i).ConstraintValue(1))
                             If (Optimization_Mod.CVConstraints.ConstraintSet(i).ConstraintUnits(1) = "None") Then
@@ -124,7 +124,7 @@ Partial Friend Class SizingDesignRequirements_UC
                             Else
                                 ConstraintUnits = Optimization_Mod.CVConstraints.ConstraintSet(i).ConstraintUnits(1)
                             End If
-                            Select Case Optimization_Mod.CVConstraints.DesignConstraintComparison(ConstraintPriority)
+                            Select Case Optimization_Mod.CVConstraints.ConstraintMinMax(ConstraintPriority)
                                 Case -1
                                     ConstraintComparison = "> "
                                 Case 1
@@ -155,7 +155,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     ' column i shows ConstraintSet(i - 1).
                     For i = 2 To .Cols - 1
                         GridHeader = Optimization_Mod.JctConstraints.ConstraintSet(i - 1).SetName
-                        ConstraintPriority = Optimization_Mod.JctConstraints.ConstraintSet(i - 1).Priority(1)
+                        ConstraintPriority = Optimization_Mod.JctConstraints.ConstraintSet(i - 1).ConstraintIndex(1)
                         If Optimization_Mod.JctConstraints.ConstraintSet(i - 1).ConstraintValue(1) <> Single.MinValue Then
                             ConstraintValue = CommonStrings.ToSTR(Optimization_Mod.JctConstraints.ConstraintSet(i - 1).ConstraintValue(1))
                             If (Optimization_Mod.JctConstraints.ConstraintSet(i - 1).ConstraintUnits(1) = "None") Then
@@ -163,7 +163,7 @@ Partial Friend Class SizingDesignRequirements_UC
                             Else
                                 ConstraintUnits = Optimization_Mod.JctConstraints.ConstraintSet(i - 1).ConstraintUnits(1)
                             End If
-                            Select Case Optimization_Mod.JctConstraints.DesignConstraintComparison(ConstraintPriority)
+                            Select Case Optimization_Mod.JctConstraints.ConstraintMinMax(ConstraintPriority)
                                 Case -1
                                     ConstraintComparison = "> "
                                 Case 1

@@ -304,7 +304,7 @@ L0:
                     JctStatus2 = FindPipeEndpoint(Pipe2, JctIndex)
                     JctPressOut = PipeObj(Pipe1).OutputPressureStag(JctStatus1)
                     JctPressIn = PipeObj(Pipe2).OutputPressureStag(JctStatus2)
-                Case cJOVALVE
+                Case JunctionTypeEnum.ORIFICE
                     If .JOrifice.ExitType = -1 Then
                         'Exit type outlet.
                         JctPressOut = .OutputPressureStag + DP_Out(Pipe1)
@@ -671,7 +671,7 @@ L0:
                             Return True
                         End If
                 End Select
-            ElseIf JctType = cJOVALVE Then
+            ElseIf JctType = JunctionTypeEnum.ORIFICE Then
                 If .JOrifice.ExitType = -1 Then
                     Return True
                 End If
@@ -730,7 +730,7 @@ L0:
                 Return True
             ' The open state is required here for every exit type, although Is_Exit_Type itself
             ' tests it only for relief type 3.
-            ElseIf .GetJctState = jctstatusEnum.jctstatusOpen And ((.JctType = JunctionTypeEnum.VALVE And Is_Exit_Type(JctIndex) = True) Or (.JctType = cJOVALVE And Is_Exit_Type(JctIndex)) Or (.JctType = JunctionTypeEnum.RELIEF_VALVE And ReliefValveType(JctIndex) = 2) Or (.JctType = JunctionTypeEnum.RELIEF_VALVE And ReliefValveType(JctIndex) = 3 And .NumOpenLegsAtJct = 1)) Then
+            ElseIf .GetJctState = jctstatusEnum.jctstatusOpen And ((.JctType = JunctionTypeEnum.VALVE And Is_Exit_Type(JctIndex) = True) Or (.JctType = JunctionTypeEnum.ORIFICE And Is_Exit_Type(JctIndex)) Or (.JctType = JunctionTypeEnum.RELIEF_VALVE And ReliefValveType(JctIndex) = 2) Or (.JctType = JunctionTypeEnum.RELIEF_VALVE And ReliefValveType(JctIndex) = 3 And .NumOpenLegsAtJct = 1)) Then
                 Return True
             ' Order matters here. The tank, type 4, type 28, reference-pressure and exit checks
             ' above return before this test. ModelStatus therefore only blocks the spray, PRV, PSV

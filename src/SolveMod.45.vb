@@ -76,7 +76,7 @@ Partial Module SolveMod
                 ' The leg beyond such a junction is not marked.
                 If .JctType = JCT_BD Or .JctType = JCT_MJ Then
                     If Not .SystemCurveIsFixedFlow Then Exit Do
-                ElseIf .JctType = JCT_MD Then
+                ElseIf .JctType = JunctionTypeEnum.BRANCH Then
                     If UnitsExist(.JBranch.BoundaryFlowUnits) And .JBranch.BoundaryFlow <> 0 Then Exit Do
                 End If
             End With

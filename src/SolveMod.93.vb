@@ -224,6 +224,9 @@ Partial Friend Module SolveMod
         IGNORE_LOCAL_ITERATION_ERROR = -999
         SIMULATION_END_ON_EVENT = -1001
         SIMULATION_END_ON_DESIGN_ALERT = -1002
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        UpstreamBranchError = 1
     End Enum
 
     Friend Enum PumpCtrlStateEnum
@@ -280,6 +283,12 @@ Partial Friend Module SolveMod
         runsolverArchive = 2
         runsolverGraph = 3
         RunSolverTransient = 4
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        runsolverDisplayOutputOnly = 5
+        solverPause = 6
+        solverRun = 7
+        SILENT_BATCH = 8
     End Enum
 
     Public Enum TeePatterns

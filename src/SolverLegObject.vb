@@ -484,6 +484,17 @@ Class SolverLegObject
         legtypeSetInternal = 7
         legtypeClosed = 8
         legtypeTopping = 9
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        legtypeKnownDirect = 10
+        legClosed_Pressure = 11
+        legtypeArbitrary = 12
+        legtypeUnknownFwd = 13
+        legtypePipeSumDependent = 14
+        legtypeCombSumDependent = 15
+        legtypePipe = 16
+        LegTypePump = 17
+        legtypeMaxSolvableLegType = 18
     End Enum
     Friend Enum leggroupEnum
         leggroupVariable = 0

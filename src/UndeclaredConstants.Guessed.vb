@@ -607,9 +607,6 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const orificeRoundEntrance As Integer = 1
     Friend Const orificeSharpEdgedUser As Integer = 2
 
-    ' First used in Pump_Form.23.vb.
-    Friend Const EstimateValveTimingCrankAngles As Integer = 0
-
     ' First used in Pipe_Cls.23.vb.
     Friend Const MDI_Mode_ As Integer = 0
 

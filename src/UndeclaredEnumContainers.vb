@@ -10,25 +10,25 @@ Friend NotInheritable Class modCompileInputs
     Private Sub New()
     End Sub
     Public Enum funcPipeObjIdxEnum
-        JCT_SPRAY
-        JCT_RELIEF_VALVE
-        JCT_TANK
-        JCT_PIPE_EXIT_1
-        JCT_ASSIGNED_PRESSURE
-        JCT_DEAD_END
-        JCT_ASSIGNED_FLOW
-        JCT_ASSIGNED_MASS_FLOW
-        JCT_JET_PUMP
-        JCT_TEE
-        JCT_WYE
-        JCT_BRANCH_FLOW_OR_LEAK
-        JCT_VALVE
-        JCT_GENERAL_COMPONENT
-        JCT_VOLUME_BALANCE
-        JCT_PUMP
-        JCT_CONTROL_VALVE
-        JCT_PIPE_EXIT_0
-        JCT_PIPE_EXIT_2
+        JCT_SPRAY = 16 ' compared with JctObj().JctType: JunctionTypeEnum numbers; 0 (None) = no such junction type here
+        JCT_RELIEF_VALVE = 21
+        JCT_TANK = 2
+        JCT_PIPE_EXIT_1 = 0
+        JCT_ASSIGNED_PRESSURE = 4
+        JCT_DEAD_END = 11
+        JCT_ASSIGNED_FLOW = 3
+        JCT_ASSIGNED_MASS_FLOW = 3
+        JCT_JET_PUMP = 18
+        JCT_TEE = 7
+        JCT_WYE = 7
+        JCT_BRANCH_FLOW_OR_LEAK = 1
+        JCT_VALVE = 8
+        JCT_GENERAL_COMPONENT = 20
+        JCT_VOLUME_BALANCE = 19
+        JCT_PUMP = 17
+        JCT_CONTROL_VALVE = 9
+        JCT_PIPE_EXIT_0 = 0
+        JCT_PIPE_EXIT_2 = 0
     End Enum
 End Class
 
@@ -37,7 +37,7 @@ Friend NotInheritable Class IOFlowModule
     Private Sub New()
     End Sub
     Public Enum jctstatusEnum
-        jctstatusClosed
+        jctstatusClosed = 1 ' = GlobalDeclarations.jctstatusEnum.jctstatusClosed (compared with GetJctState)
     End Enum
     Public Enum JctSolStatusEnum
         jctstatusPressureKnownIn
@@ -50,15 +50,15 @@ Friend NotInheritable Class IOFlowModule
         discardedInTransient
     End Enum
     Public Enum ObjectTypeEnum
-        otJctPresKnown
-        otJctTerminator
-        otJctBranch
-        otJctNode
-        otJctValve
-        otJctRelief
-        otJctHoseReel
-        otJctCtrlValve
-        otJctSpray
+        otJctPresKnown = 4 ' compared with .JctType: JunctionTypeEnum numbers; 0 (None) = no such junction type here
+        otJctTerminator = 0
+        otJctBranch = 1
+        otJctNode = 0
+        otJctValve = 8
+        otJctRelief = 21
+        otJctHoseReel = 0
+        otJctCtrlValve = 9
+        otJctSpray = 16
     End Enum
     Public Enum ReliefValveTypeEnum
         rvtypeThreePos
@@ -275,11 +275,11 @@ Friend NotInheritable Class JunctionRule
     Private Sub New()
     End Sub
     Public Enum JunctionType
-        jTypeCheckValve
-        jTypeValve
-        jTypeReliefValve
-        jTypeSpray
-        jTypeNodeFill
+        jTypeCheckValve = 10 ' compared with JctType: JunctionTypeEnum numbers; 0 (None) = no such junction type here
+        jTypeValve = 8
+        jTypeReliefValve = 21
+        jTypeSpray = 16
+        jTypeNodeFill = 0
     End Enum
 End Class
 
@@ -579,7 +579,7 @@ Friend NotInheritable Class EngUnits
     Private Sub New()
     End Sub
     Public Enum UnitType
-        cTimeUnits
+        cTimeUnits = 24 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
     End Enum
 End Class
 

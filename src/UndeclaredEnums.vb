@@ -441,8 +441,8 @@ End Enum
 
 ''' <summary>Used in Directed_Graph.vb, SOLVMOD2.10.vb, SOLVMOD2.28.vb and 2 more.</summary>
 Public Enum PipeEndEnum
-    PipeEndK
-    PipeEndJ
+    PipeEndK = 2 ' = CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2)
+    PipeEndJ = 1
     UpstreamEnd
     DownstreamEnd
     pipeEndTmin
@@ -477,30 +477,8 @@ Public Enum UnitEnum
     drIEnthalpy
 End Enum
 
-''' <summary>Used in JunctionCommon.14.vb, SOLVMOD2.26.vb.</summary>
+''' <summary>Used in SOLVMOD2.26.vb.</summary>
 Public Enum enumJunctionType
-    elemTeeWye = 7
-    elemThreeWayValve = 27
-    elemBranch = 1
-    elemNone = 100
-    elemAreaChange = 5
-    elemElbow = 6
-    elemValve = 8
-    elemCheckValve = 10
-    elemOrifice = 12
-    elemVenturi = 13
-    elemScreen = 14
-    elemHeatExch = 15
-    elemGenComp = 20
-    elemReliefValve = 21
-    elemControlValve = 9
-    elemDeadEnd = 11
-    elemFlowKnown = 3
-    elemPressureKnown = 4
-    elemPump = 17
-    elemSeparator = 26
-    elemSpray = 16
-    elemTank = 2
     JctType_Tank = 101
     JctType_FlowKnown = 102
     JctType_PresKnown = 103
@@ -598,53 +576,53 @@ End Enum
 
 ''' <summary>Used in AS_ParametricStudyUC.4.vb, AnalysisSetup/PulsationData.vb, AssignedPressure_Form.3.vb and 28 more.</summary>
 Public Enum JunctionType
-    InlineValve
-    Tank
-    TEE_BRANCH
-    BOUNDARY
-    ASSIGNED_FLOW
-    rvOrifice
-    rvVenturi
-    rvValve
-    Vent
-    Elbow
-    Branch
-    InOutFitting
-    SourceSink
-    Venturi
-    Orifice
-    PumpFan
-    FanPump
-    CompressorStation
-    ValveJunction
-    CvWithDed
-    PrvWithDed
-    Valve
-    CheckValve
-    PRValve
-    TankPump
-    Sprayer
-    Jct3Way
-    CollapsedValve
-    PressureJct
-    ReliefValve
-    GasAccumulator
-    Vessel
-    SurgeTank
-    AirValve
-    AreaChange
-    ControlValve
-    FMGeneralComponent
-    FlowKnown
-    GeneralComponent
-    PressureKnown
-    Pump
-    Reservoir
-    Spray
-    Tee
-    Transition
-    CompResPipe
-    OpenEndPipe
+    InlineValve = 0 ' compared with JctType: JunctionTypeEnum numbers, chosen by the junction data the code then reads (BOUNDARY reads JBranch, PRValve JReliefValve...); 0 (None) = no such junction type here
+    Tank = 2
+    TEE_BRANCH = 7
+    BOUNDARY = 1
+    ASSIGNED_FLOW = 3
+    rvOrifice = 12
+    rvVenturi = 13
+    rvValve = 8
+    Vent = 0
+    Elbow = 6
+    Branch = 1
+    InOutFitting = 0
+    SourceSink = 0
+    Venturi = 13
+    Orifice = 12
+    PumpFan = 17
+    FanPump = 17
+    CompressorStation = 17
+    ValveJunction = 9
+    CvWithDed = 9
+    PrvWithDed = 9
+    Valve = 8
+    CheckValve = 10
+    PRValve = 21
+    TankPump = 17
+    Sprayer = 16
+    Jct3Way = 27
+    CollapsedValve = 0
+    PressureJct = 4
+    ReliefValve = 21
+    GasAccumulator = 22
+    Vessel = 0
+    SurgeTank = 24
+    AirValve = 25
+    AreaChange = 5
+    ControlValve = 9
+    FMGeneralComponent = 0
+    FlowKnown = 3
+    GeneralComponent = 20
+    PressureKnown = 4
+    Pump = 17
+    Reservoir = 2
+    Spray = 16
+    Tee = 7
+    Transition = 0
+    CompResPipe = 0
+    OpenEndPipe = 0
 End Enum
 
 ''' <summary>Used in Pipe_Cls.5.vb.</summary>
@@ -1574,18 +1552,18 @@ End Enum
 
 ''' <summary>Used in AS_SolutionMethodUC.5.vb, LibraryBrowser_UC.7.vb, SolveMod_InitialGuess.vb.</summary>
 Public Enum CompType
-    Heat_Exchanger
-    Tank
-    PLTmdm
-    Filter
-    Strainer
-    CmpndOr1WayVlv
-    VlvCntrl
-    Pump
-    Spray
-    Branch
-    FlowJct
-    Compressor
+    Heat_Exchanger = 15 ' Select Case JctType / NumberOfComponentTypes index: JunctionTypeEnum numbers (PLTmdm known pressure, CmpndOr1WayVlv relief, VlvCntrl PRV/PSV/FCV); 0 (None) = no such type
+    Tank = 2
+    PLTmdm = 4
+    Filter = 0
+    Strainer = 0
+    CmpndOr1WayVlv = 21
+    VlvCntrl = 9
+    Pump = 17
+    Spray = 16
+    Branch = 1
+    FlowJct = 3
+    Compressor = 0
 End Enum
 
 ''' <summary>Used in SolveMod.62.vb.</summary>
@@ -1748,20 +1726,20 @@ End Enum
 
 ''' <summary>Used in ControlValve_Form.5.vb, Graphics.6.vb, SolveMod.67.vb.</summary>
 Public Enum JunctionEnum
-    jctPump = 17 ' compared with JctObj().JctType: JunctionTypeEnum numbers; -1 = no such junction type here
+    jctPump = 17 ' compared with JctObj().JctType: JunctionTypeEnum numbers; 0 (None) = no such junction type here
     jctValve = 8
-    jctPipeAccess = -1
-    jctPilotCntlValve = -1
+    jctPipeAccess = 0
+    jctPilotCntlValve = 0
     jctCheckValve = 10
-    jctVSDValve = -1
-    jctPSV = -1
+    jctVSDValve = 0
+    jctPSV = 0
     jctHeatExchanger = 15
     jctTank = 2
-    JctTypeRoe = -1
+    JctTypeRoe = 0
     JctTypeSpray = 16
     JctTypePump = 17
-    JctTypeBackPressureValve = -1
-    JctTypePressureBreaker = -1
+    JctTypeBackPressureValve = 0
+    JctTypePressureBreaker = 0
     JctTypeReliefValve = 21
     jctControlValve = 9
 End Enum
@@ -2048,12 +2026,12 @@ End Enum
 
 ''' <summary>Used in TransientOutputFile_Cls.vb.</summary>
 Public Enum ModJctType
-    diJOrifice
-    diJPump
-    diJRV_NRV
-    diJSprayNzl
-    diJTank
-    diJValve
+    diJOrifice = 12 ' Select Case .JctType (TransientOutputFile_Cls.vb): JunctionTypeEnum numbers
+    diJPump = 17
+    diJRV_NRV = 21
+    diJSprayNzl = 16
+    diJTank = 2
+    diJValve = 8
 End Enum
 
 ''' <summary>Used in ReliefValve_Form.8.vb.</summary>
@@ -2795,9 +2773,9 @@ End Enum
 ''' <summary>Used in ComponentData.18.vb, HeatExchanger.11.vb, HeatExchanger.2.vb and 16 more.</summary>
 Public Enum RoughnessType
     General
-    Darcy
-    Hazen
-    manning
+    Darcy = 0 ' = MatLibArrow11.MatLib.RoughnessType (same .RoughnessType Select in Optimization_Mod.16.vb)
+    Hazen = 10
+    manning = 1
     SIE
     FriFac
     BlasiusCF
@@ -3039,10 +3017,10 @@ End Enum
 
 ''' <summary>Used in SolveMod.48.vb.</summary>
 Public Enum eTVIndex
-    VariableFlow
-    PercentDesign
-    Pressure
-    CircuitEnthalpyTemperature
+    VariableFlow = 4 ' PreferredUnits index = unit family; converted as ft3/s, lbm/s, pressure, Btu/lbm (SolveMod.48.vb)
+    PercentDesign = 5
+    Pressure = 6
+    CircuitEnthalpyTemperature = 21
 End Enum
 
 ''' <summary>Used in Scenario.3.vb.</summary>
@@ -3512,8 +3490,8 @@ End Enum
 
 ''' <summary>Used in AssignedPressure.vb, AssignedPressure_Form.frm.vb.</summary>
 Public Enum UnitTypes
-    tim
-    cTimeUnits
+    tim = 24 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
+    cTimeUnits = 24
 End Enum
 
 ''' <summary>Used in Units_Mod.7.vb.</summary>
@@ -4538,9 +4516,9 @@ End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb, TransientEventSimple.vb.</summary>
 Public Enum eParameter
-    Conductivity
-    LengthSmall
-    HeatTransferCoeff
+    Conductivity = 15 ' PreferredUnits index = unit family (Units_Mod.9.vb: 10 Diameter, for thickness; 15 Conductivity; 17 Convection Coefficient)
+    LengthSmall = 10
+    HeatTransferCoeff = 17
 End Enum
 
 ''' <summary>Used in CheckValve_Form.7.vb.</summary>
@@ -4859,8 +4837,8 @@ End Enum
 ''' <summary>Used in GlobalEdit_Pipe_Form.5.vb, SolveMod.47.vb, TransientOutputFile.8.vb.</summary>
 Public Enum ObjectTypeEnum
     PipeType
-    ObjTypeTank
-    otJctPump
+    ObjTypeTank = 2 ' junction types (NumberOfComponentTypes index / compared with .JctType)
+    otJctPump = 17
 End Enum
 
 ''' <summary>Used in Units_Mod.vb.</summary>
@@ -5424,7 +5402,7 @@ End Enum
 
 ''' <summary>Used in AFTGraphFunctions.3.vb, CurveFit_Form.23.vb, GSCVariable.vb and 1 more.</summary>
 Public Enum UnitFamilyIndex
-    Pressure
+    Pressure = 6 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
@@ -5451,8 +5429,8 @@ End Enum
 
 ''' <summary>Used in CommonControls.6.vb.</summary>
 Public Enum TextStyleSettings
-    flexTextFlat
-    flexTextInsetLight
+    flexTextFlat = 0 ' = C1 stand-in TextStyleSettings
+    flexTextInsetLight = 3
 End Enum
 
 ''' <summary>Used in HeatExchanger_Calc.vb.</summary>
@@ -6374,7 +6352,7 @@ End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
 Public Enum eParameterSimpleType
-    HeatTransferCoeff
+    HeatTransferCoeff = 17 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
 End Enum
 
 ''' <summary>Used in UniquePipe.vb.</summary>
@@ -6895,7 +6873,7 @@ End Enum
 
 ''' <summary>Used in Pump.6.vb.</summary>
 Public Enum ParamTypesEnum
-    ParamTypeTime
+    ParamTypeTime = 24 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.12.vb.</summary>
@@ -6960,7 +6938,7 @@ End Enum
 
 ''' <summary>Used in GraphMultiScenarioPumpVsSys_Form.vb.</summary>
 Public Enum NodeChangeTypeEnum
-    CheckedState
+    CheckedState = 3 ' = DevExpress stand-in NodeChangeTypeEnum.CheckedState
 End Enum
 
 ''' <summary>Used in SolveMod.71.vb.</summary>
@@ -7248,7 +7226,7 @@ End Enum
 
 ''' <summary>Used in SolveMod.27.vb.</summary>
 Public Enum CustomUnitGroupIndex
-    cugidInputTime
+    cugidInputTime = 24 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
 End Enum
 
 ''' <summary>Used in SOLVMOD2.14.vb.</summary>

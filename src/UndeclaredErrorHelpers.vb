@@ -70,4 +70,17 @@ Friend Module UndeclaredErrorHelpers
         MsgBox(Message, Style, Title)
     End Sub
 
+    ''' <summary>Logs an error with the procedure of the given stack frame.</summary>
+    Friend Sub WriteToErrorLogFile(ByVal Description As String, ByVal Number As Integer, Optional ByVal Frame As System.Diagnostics.StackFrame = Nothing)
+        Dim Where As String = ""
+        If Frame IsNot Nothing AndAlso Frame.GetMethod() IsNot Nothing Then Where = " in " & Frame.GetMethod().Name
+        Outputlog("Error " & Number & Where & ": " & Description)
+    End Sub
+
+    ''' <summary>Shows a warning to the user and logs it.</summary>
+    Friend Sub WarningBox(ByVal Message As String)
+        Outputlog(Message)
+        MsgBox(Message, MsgBoxStyle.Exclamation)
+    End Sub
+
 End Module

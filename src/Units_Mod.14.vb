@@ -23,16 +23,25 @@ Partial Module Units_Mod
    Friend Enum unitsourceEnum
       unitsourceApplication = 0
       unitsourceUser = 1
+       ' Names the code uses for which no stored value is known: numbered after the last
+       ' member, so they match no value stored or compared elsewhere.
+       UnitSourceUSCustomary = 2
    End Enum
    Friend Enum unitstatusEnum
       unitstatusUnavailable = 0
       unitstatusActive = 1
       unitstatusInactive = 2
+       ' Names the code uses for which no stored value is known: numbered after the last
+       ' member, so they match no value stored or compared elsewhere.
+       unitstatusVisible = 3
    End Enum
    Friend Enum unitsystemEnum
       unitsystemBoth = 0
       unitsystemEnglish = 1
       unitsystemSI = 2
+       ' Names the code uses for which no stored value is known: numbered after the last
+       ' member, so they match no value stored or compared elsewhere.
+       unitsystemEng = 3
    End Enum
    
 

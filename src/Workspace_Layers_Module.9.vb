@@ -39,6 +39,9 @@ Partial Module Workspace_Layers_Module
             NextSib
             FirstChild
             LastChild
+            ' Names the code uses for which no stored value is known: numbered after the last
+            ' member, so they match no value stored or compared elsewhere.
+            Undefined = 5
         End Enum
 
 #Region " FIND RELATIVE SCENARIO INFORMATION "
@@ -679,6 +682,14 @@ Partial Module Workspace_Layers_Module
         [ScenarioComparison]
         [Folder]
         [DesignAlert]
+        ' Names the code uses for which no stored value is known: numbered after the last
+        ' member, so they match no value stored or compared elsewhere.
+        ParameterText = 5
+        Default = 6
+        Advanced = 7
+        Sensitivity = 8
+        DataArea = 9
+        AllObjects = 10
     End Enum
 
 

@@ -14,6 +14,11 @@ Partial Class ExcelExportManager
 		grdExportTypeTable
 		grdExportTypeGraph
 		grdExportTypeOther
+	    ' Names the code uses for which no stored value is known: numbered after the last
+	    ' member, so they match no value stored or compared elsewhere.
+	    Graph = 6
+	    AllSolutions = 7
+	    PumpCurve = 8
 	End Enum
 
 	Enum ExcelExportExistingItemEnum
