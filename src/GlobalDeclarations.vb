@@ -2683,7 +2683,7 @@ Friend Module GlobalDeclarations
         FLOWSECTION = 59
         EXITJUNCTION = 60
         FLOWJUNCTION = 61
-        Exit = 62
+        [Exit] = 62
         NoJunc = 63
         jHose = 64
         jAdiabaticJoin = 65
@@ -3277,7 +3277,7 @@ Friend Module GlobalDeclarations
         IsAbsolutePressure = 17
         PressureTypeDirect = 18
         Stagnation = 19
-        Static = 20
+        [Static] = 20
         Unspecified = 21
         PRESSTYPE_ABSOL = 22
         PRESSTYPE_RELATIVE = 23

@@ -161,7 +161,7 @@ Friend NotInheritable Class Enums
     Private Sub New()
     End Sub
     Public Enum UnitsTypeEnum
-        TimeUnits
+        TimeUnits = 24 ' unit family index (Units_Mod.9.vb)
     End Enum
     Public Enum eComplexityLevel
         Full

@@ -792,15 +792,15 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.6.vb.</summary>
 Public Enum geGridComboActionOptionsEnum
-    gecReplaceOnly
-    gecAddExisting
-    gecRemoveExisting
-    gecReplaceAll
-    gecPickConvection
-    gecInactivate
-    gecUseHTAreaRatio
-    gecPickConductivity
-    gecPickThickness
+    gecReplaceOnly = 0 ' indexes of CommonStrings.GetGEPipeGridComboListText (compared with GetGEPipeGridComboListEnum); gecInactivate = 5 Data Application (sets Applied)
+    gecAddExisting = 2
+    gecRemoveExisting = 4
+    gecReplaceAll = 1
+    gecPickConvection = 9
+    gecInactivate = 5
+    gecUseHTAreaRatio = 12
+    gecPickConductivity = 10
+    gecPickThickness = 11
     gecReplaceUnitless
 End Enum
 
@@ -1537,8 +1537,8 @@ End Enum
 ''' <summary>Used in JunctionCommon.2.vb.</summary>
 Public Enum geEnumGridComboListJctSWO
     geJctDoNotChange
-    geJctFillBlanks
-    geJctDeleteDuplicates
+    geJctFillBlanks = 2 ' indexes of CommonStrings.GetGEJctGridComboListText: 2 Add (sets bits), 4 Remove (clears bits)
+    geJctDeleteDuplicates = 4
     geJctDoNotAddDelete
 End Enum
 
@@ -1638,9 +1638,9 @@ Public Enum UnitsFamily
     UnitsControlValveCvcUpstream
     UnitsControlValveOtherBackPressure
     UnitsNone
-    ufPressure
-    ufAxialLength
-    ufTemperature
+    ufPressure = 6 ' unit family index (Units_Mod.9.vb)
+    ufAxialLength = 0
+    ufTemperature = 7
 End Enum
 
 ''' <summary>Used in Output_Mod.5.vb.</summary>
@@ -1718,10 +1718,10 @@ End Enum
 ''' <summary>Used in PumpSuggestForm.5.vb.</summary>
 Public Enum MapParamEnum
     Head
-    VolumeFlow
-    AxialLength
-    Pressure
-    MassFlow
+    VolumeFlow = 4 ' unit family index (Units_Mod.9.vb)
+    AxialLength = 0
+    Pressure = 6
+    MassFlow = 5
 End Enum
 
 ''' <summary>Used in ControlValve_Form.5.vb, Graphics.6.vb, SolveMod.67.vb.</summary>
@@ -1817,7 +1817,7 @@ Public Enum GeometryEnum
     geometrySpecifyAreaFreeSurface
     geometryWindTunnel
     geoTunnelRect
-    AreaUnit
+    AreaUnit = 1 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
@@ -1966,12 +1966,12 @@ End Enum
 ''' <summary>Used in HeatExchanger_Form.4.vb, Pipe_Cls.19.vb.</summary>
 Public Enum eParameterDataType
     DiameterLarge
-    FlowMass
-    FlowVolume
-    HeatRateConstant
-    HeatRate
-    Conductivity
-    Thickness
+    FlowMass = 5 ' unit family index (Units_Mod.9.vb)
+    FlowVolume = 4
+    HeatRateConstant = 17
+    HeatRate = 25
+    Conductivity = 15
+    Thickness = 10
 End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
@@ -2234,10 +2234,10 @@ Public Enum UnitsEnum
     unitsSquareFoot
     unitsLb
     unitsDollar
-    unitsArea
-    unitsLength
-    unitsTemperature
-    unitsPressure
+    unitsArea = 1 ' unit family index (Units_Mod.9.vb)
+    unitsLength = 0
+    unitsTemperature = 7
+    unitsPressure = 6
 End Enum
 
 ''' <summary>Used in SOLVMOD2.15.vb.</summary>
@@ -3207,7 +3207,7 @@ End Enum
 
 ''' <summary>Used in Pump_Form.9.vb.</summary>
 Public Enum ParameterDex
-    Transient_Time
+    Transient_Time = 24 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in Pipe_Form.4.vb.</summary>
@@ -3610,11 +3610,11 @@ End Enum
 
 ''' <summary>Used in Junction_Mod.13.vb.</summary>
 Public Enum GetCustomDisplayUnitEnum
-    CustomDisplayUnit_Length
-    CustomDisplayUnit_Pressure
-    CustomDisplayUnit_VolumeFlow
-    CustomDisplayUnit_MassFlow
-    CustomDisplayUnit_Velocity
+    CustomDisplayUnit_Length = 0 ' unit family index (Units_Mod.9.vb)
+    CustomDisplayUnit_Pressure = 6
+    CustomDisplayUnit_VolumeFlow = 4
+    CustomDisplayUnit_MassFlow = 5
+    CustomDisplayUnit_Velocity = 3
 End Enum
 
 ''' <summary>Used in Pipe_Cls.5.vb.</summary>
@@ -3821,7 +3821,7 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.7.vb.</summary>
 Public Enum eUnitsType
-    eTime
+    eTime = 24 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
@@ -5363,7 +5363,7 @@ End Enum
 
 ''' <summary>Used in SolveMod.21.vb.</summary>
 Public Enum _DisplayUnitTypeEnum
-    Time
+    Time = 24 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in Output_Mod.3.vb.</summary>
@@ -5612,7 +5612,7 @@ End Enum
 
 ''' <summary>Used in CheckValveForceBalance_Form.4.vb.</summary>
 Public Enum ParameterUnitsEnum
-    U_Angle
+    U_Angle = 37 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
@@ -5622,12 +5622,12 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
 Public Enum ParameterCodeEnum
-    Temperature
+    Temperature = 7 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in SolveMod.26.vb, SolveMod.91.vb.</summary>
 Public Enum ParamUnitType
-    Temperature
+    Temperature = 7 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.2.vb.</summary>
@@ -5899,7 +5899,7 @@ End Enum
 
 ''' <summary>Used in SolveMod.17.vb.</summary>
 Public Enum CustomUnitsType
-    Time
+    Time = 24 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in SOLVMOD2.30.vb.</summary>
@@ -5916,7 +5916,7 @@ End Enum
 
 ''' <summary>Used in Spray.7.vb.</summary>
 Public Enum CurrencyParamNumbers
-    kTimeTransient
+    kTimeTransient = 24 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in SolveMod.92.vb.</summary>
@@ -6113,9 +6113,9 @@ End Enum
 
 ''' <summary>Used in SolveMod.67.vb.</summary>
 Public Enum measurementtypeenum
-    massflowMeas
-    volflowMeas
-    TimeMeas
+    massflowMeas = 5 ' unit family index (Units_Mod.9.vb)
+    volflowMeas = 4
+    TimeMeas = 24
 End Enum
 
 ''' <summary>Used in Dialog_Mod.10.vb, Dialog_Mod.6.vb, FileIO_Mod.19.vb and 2 more.</summary>
@@ -6173,7 +6173,7 @@ End Enum
 
 ''' <summary>Used in Graphics.8.vb.</summary>
 Public Enum transParamGroupEnum
-    transParamGroupPressureStatic
+    transParamGroupPressureStatic = 6 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in SolveMod.28.vb.</summary>
@@ -6347,7 +6347,7 @@ End Enum
 
 ''' <summary>Used in Valve_Form.14.vb.</summary>
 Public Enum eParametersEnum
-    Time
+    Time = 24 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
@@ -6983,7 +6983,7 @@ End Enum
 
 ''' <summary>Used in SolveMod.8.vb.</summary>
 Public Enum LJUnitTypeEnum
-    timeunit
+    timeunit = 24 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in SolveMod.27.vb.</summary>
@@ -7256,7 +7256,7 @@ End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
 Public Enum ConversionTypes
-    convertPressure
+    convertPressure = 6 ' unit family index (Units_Mod.9.vb)
 End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>

@@ -685,7 +685,7 @@ Partial Module Workspace_Layers_Module
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
         ParameterText = 5
-        Default = 6
+        [Default] = 6
         Advanced = 7
         Sensitivity = 8
         DataArea = 9
