@@ -71,10 +71,13 @@ Partial Friend Class ExcelExportManager_Form
         grdExportObjsColExcelComments
         grdExportObjsColShowMeButton
         grdExportObjsColMax = grdExportObjsColShowMeButton
-        ' Names the code uses for which no stored value is known: numbered after the last
-        ' member, so they match no value stored or compared elsewhere.
-        grdExportObjsColIncludeRowHdg = 14
-        grdExportObjsColOrientation = 15
+        ' Second names for grid columns: the row-heading check is the Excel header column, the
+        ' object index/tag is the cell data of the object column (set in ExcelExportManager_Form.10.vb);
+        ' orientation on the export type column is a guess.
+        grdExportObjsColIncludeRowHdg = grdExportObjsColExcelHeader
+        grdExportObjsColOrientation = grdExportObjsColExportType
+        grdExportObjsColObjIndex = grdExportObjsColObject
+        grdExportObjsColObjTag = grdExportObjsColObject
     End Enum
 
     Private Sub CHK_ClearSheetData_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CHK_ClearSheetData.CheckedChanged

@@ -249,6 +249,11 @@ Partial Module Optimization_Mod
     optMethodGAWithContinuousMPM = 9 'No longer used.
     optMethodParticleSwarm = 10
     optMethodMax = optMethodParticleSwarm
+    ' Names the code uses for which no stored value is known: numbered after optMethodMax,
+    ' so they match no value stored or compared elsewhere.
+    optMethodHookeJeeves = 11
+    optMethodSimulatedAnnealing = 12
+    optMethodDynamicPattern = 13
   End Enum
   Friend Enum gscMethodEnum
     ''' <summary>
@@ -259,6 +264,10 @@ Partial Module Optimization_Mod
     gscMethodSLP = 2
     gscMethodSQP = 3
     gscMethodMax = gscMethodSQP
+    ' Names the code uses for which no stored value is known: numbered after the last
+    ' member, so they match no value stored or compared elsewhere.
+    SingleObjectiveConst = 4
+    MultiObjectiveLS = 5
   End Enum
   'Difference
   Friend Enum optDifferenceEnum

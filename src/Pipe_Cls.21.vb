@@ -427,7 +427,7 @@ Partial Friend Class Pipe_Cls
 				' parameter combination from appearing twice when several layers apply it.
 				For Each LayerRow As Workspace_Layers_DS.LayerRow In WorkspaceLayersDS.Layer.Select("", "layersort asc")
 					Dim LayerID As Integer = LayerRow.LayerID
-					If LayerRow.LayerCategory = Workspace_Layers_DS.LayerCategoryEnum.DisplayText And LayerRow.LayerVisible Then
+					If LayerRow.LayerCategory = Workspace_Layers_Module.LayerCategoryEnum.DisplayText And LayerRow.LayerVisible Then
 						If DisplayTextSpecByLayer.ContainsKey(LayerID) Then
 							If DisplayTextSpecByLayer.Item(LayerID).AppliedPipeTags.ContainsKey(Number) Then
 								Dim DText As ObjectDisplayText = DisplayTextSpecByLayer.Item(LayerID).AppliedPipeTags.Item(Number)

@@ -690,6 +690,7 @@ Partial Module Workspace_Layers_Module
         Sensitivity = 8
         DataArea = 9
         AllObjects = 10
+        DisplayText = 11
     End Enum
 
 
