@@ -42,7 +42,7 @@ Partial Module AFTAPI
             ' This resolves the tag to an index into JctObj, and -1 means no such object exists.
             ' Every later step indexes JctObj with this value, so the existence check must stay
             ' ahead of all of them.
-            Call AFTAPI.APIGetObjectData(ObjInfo.ObjectInfo)
+            Call APIGetObjectData(ObjInfo.ObjectInfo)
             If (ObjInfo.ObjectInfo.Index = -1) Then
                 ObjInfo.ObjectInfo.ObjError = "Parameter cannot be set - given object does not exist"
                 Err = True

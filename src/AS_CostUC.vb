@@ -757,7 +757,7 @@ Partial Friend Class AS_CostUC
             ClearOptions(FRM_Optimize)
 
             Select Case .CostLevel
-                Case GlobalDeclarations.automatedBackgroundCalcNoOptimization
+                Case optlevelEnum.optlevelNone
                     OPT_Optimize_DoNotOptimize.Checked = True
 
                ' Transfer_CostData writes the literal 2 for the calculate-costs button. This

@@ -465,7 +465,7 @@ Partial Friend Class AS_Fluid_GasUC
         Call ChangeAllSourceJunctions()
 
         'Make sure fluid is all defined
-        FORMMDI.ModelDefinitionComplete(2) = IsFluidAllDefined()
+        FORMMDI.CheckList_Status(2) = IsFluidAllDefined()
 
         ' The general list is refreshed only when the model data window is showing. Otherwise the
         ' workspace is flagged so it updates later.

@@ -384,7 +384,7 @@ Partial Class AS_SolutionMethodUC
 
             solutionDataInfo = SolutionMethodData.SolutionCtrlInfo
             Call TransferSolutionData(SolutionControlDataBlock.All)
-            Call SolutionMethodData.TransferDataToExternalObjects(Section.SolutionMethod)
+            Call SolutionMethodData.TransferDataToExternalObjects(AnalysisSetup.Section.SolutionMethod)
             Call Write_INI_AdvancedSolutionParameters()
             SolutionMethodData.SolutionCtrlInfo = solutionDataInfo
 

@@ -131,7 +131,7 @@ Partial Friend Class AreaChange_Form
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For DAIndex = 1 To .NumDesignAlerts
-                SaveDAIDs(DAIndex) = .Item(DAIndex)
+                SaveDAIDs(DAIndex) = .DesignAlertSetID(DAIndex)
             Next DAIndex
             'clear the list
             ComponentData.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -141,7 +141,7 @@ Partial Friend Class AreaChange_Form
                 ' Only alerts of version 2 or later are checked. Transfer_AreaChange_Data always
                 ' saves alerts as version 2.
                 If .DesignAlertVersion(DAIndex) >= 2 Then
-                    DAID = .Item(DAIndex)
+                    DAID = .DesignAlertSetID(DAIndex)
                     ' IDs that are not in the refilled list are skipped.
                     DAIDIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, DAID)
                     If DAIDIndex >= 0 Then

@@ -512,7 +512,7 @@ Partial Friend Class AssignedPressure_Form
         If (FormUsage = specwinUsageEnum.specwinUsageDataReview Or FormUsage = specwinUsageEnum.specwinUsageCustomJctReview Or ComponentData.Lock.GetIsReadOnly()) Then
             SetupReadOnly()
         Else
-            If ComponentData.ScenarioMgr.ActiveScenario.ReadOnlyScenarioFlag > ScenarioData.ScenarioReadOnlyMode.iROScenario_ReadWrite Then
+            If ComponentData.ScenarioMgr.ActiveScenario.ReadOnlyScenarioFlag > 0 Then
                 SetupReadOnly()
             Else
                 If FormUsage = specwinUsageEnum.specwinUsageNormalNoJump Then BTN_Jump.Enabled = False

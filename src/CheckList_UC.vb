@@ -205,8 +205,8 @@ Friend Class CheckList_UC
                     IMG_Check_SolutionControl.Visible = True
                     IMG_Check_SolutionControl.SizeMode = Windows.Forms.PictureBoxSizeMode.AutoSize
                     IMG_Check_SolutionControl.BorderStyle = Windows.Forms.BorderStyle.None
-                    ' iControlIndex equals the enum value, so it indexes the matching Check entry.
-                    If FORMMDI.Check(iControlIndex) Then
+                    ' Each control reads its own MDI checklist entry (ChecklistEnum), whose numbers differ from ControlIndexEnum.
+                    If FORMMDI.CheckList_Status(ChecklistEnum.checkListSolutionControl) Then
                         IMG_Check_SolutionControl.Image = My.Resources.checktick
                     Else
                         IMG_Check_SolutionControl.Image = My.Resources.checkexclamation
@@ -218,7 +218,7 @@ Friend Class CheckList_UC
                     IMG_Check_SysProperties.Visible = True
                     IMG_Check_SysProperties.SizeMode = Windows.Forms.PictureBoxSizeMode.AutoSize
                     IMG_Check_SysProperties.BorderStyle = Windows.Forms.BorderStyle.None
-                    If FORMMDI.Check(iControlIndex) Then
+                    If FORMMDI.CheckList_Status(ChecklistEnum.checkListSystemProperties) Then
                         IMG_Check_SysProperties.Image = My.Resources.checktick
                     Else
                         IMG_Check_SysProperties.Image = My.Resources.checkexclamation
@@ -230,7 +230,7 @@ Friend Class CheckList_UC
                     IMG_Check_PipesAndJct.Visible = True
                     IMG_Check_PipesAndJct.SizeMode = Windows.Forms.PictureBoxSizeMode.AutoSize
                     IMG_Check_PipesAndJct.BorderStyle = Windows.Forms.BorderStyle.None
-                    If FORMMDI.Check(iControlIndex) Then
+                    If FORMMDI.CheckList_Status(ChecklistEnum.checkListDefinePipesJcts) Then
                         IMG_Check_PipesAndJct.Image = My.Resources.checktick
                     Else
                         IMG_Check_PipesAndJct.Image = My.Resources.checkexclamation
@@ -242,7 +242,7 @@ Friend Class CheckList_UC
                     IMG_Check_TransientControl.Visible = True
                     IMG_Check_TransientControl.SizeMode = Windows.Forms.PictureBoxSizeMode.AutoSize
                     IMG_Check_TransientControl.BorderStyle = Windows.Forms.BorderStyle.None
-                    If FORMMDI.Check(iControlIndex) Then
+                    If FORMMDI.CheckList_Status(ChecklistEnum.checkListTransientControl) Then
                         IMG_Check_TransientControl.Image = My.Resources.checktick
                     Else
                         IMG_Check_TransientControl.Image = My.Resources.checkexclamation
@@ -260,7 +260,7 @@ Friend Class CheckList_UC
                         IMG_Check_OptControl.Visible = True
                         IMG_Check_OptControl.SizeMode = Windows.Forms.PictureBoxSizeMode.AutoSize
                         IMG_Check_OptControl.BorderStyle = Windows.Forms.BorderStyle.None
-                        If FORMMDI.Check(iControlIndex) Then
+                        If FORMMDI.CheckList_Status(ChecklistEnum.checkListOptimizationControl) Then
                             IMG_Check_OptControl.Image = My.Resources.checktick
                         Else
                             IMG_Check_OptControl.Image = My.Resources.checkexclamation
@@ -276,7 +276,7 @@ Friend Class CheckList_UC
                         IMG_Check_CostSettings.Visible = True
                         IMG_Check_CostSettings.SizeMode = Windows.Forms.PictureBoxSizeMode.AutoSize
                         IMG_Check_CostSettings.BorderStyle = Windows.Forms.BorderStyle.None
-                        If FORMMDI.Check(iControlIndex) Then
+                        If FORMMDI.CheckList_Status(ChecklistEnum.checkListCostSettings) Then
                             IMG_Check_CostSettings.Image = My.Resources.checktick
                         Else
                             IMG_Check_CostSettings.Image = My.Resources.checkexclamation
@@ -291,7 +291,7 @@ Friend Class CheckList_UC
                     IMG_Check_GSCSettings.Visible = True
                     IMG_Check_GSCSettings.SizeMode = Windows.Forms.PictureBoxSizeMode.AutoSize
                     IMG_Check_GSCSettings.BorderStyle = Windows.Forms.BorderStyle.None
-                    If FORMMDI.Check(iControlIndex) Then
+                    If FORMMDI.CheckList_Status(ChecklistEnum.checkListGSCSettings) Then
                         IMG_Check_GSCSettings.Image = My.Resources.checktick
                     Else
                         IMG_Check_GSCSettings.Image = My.Resources.checkexclamation

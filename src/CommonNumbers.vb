@@ -66,7 +66,7 @@ Module CommonNumbers
 			Case ComponentData.ChangeCodeEnum.chngAddString
 				ExistingString = ExistingString & NewStringParam
 			Case ComponentData.ChangeCodeEnum.chngDeleteString
-				ExistingString = CommonStrings.DeleteString(NewStringParam, ExistingString)
+				ExistingString = CommonStrings.StripCharacter(ExistingString, NewStringParam)
 			Case Else 'this covers chngDecreaseByPct, chngIncreaseByPct, and chngSetEqualTo and other Invalid constants
 				ErrorFlag = ComponentData.ChangeObjErrorEnum.chngerrChangeTypeInvalid
 		End Select

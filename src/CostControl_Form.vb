@@ -1248,7 +1248,7 @@ Friend Class CostControl_Form
 
     Private Sub TXT_Life_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Life.Leave
         ' The system life may be blank or positive when the focus leaves the box.
-        CheckParameterMagnitude(TXT_Life, "System Life", 0, vbPositiveBlankOK, 0, numType, False, False, True, "")
+        CheckParameterMagnitude(TXT_Life, "System Life", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, False, False, True, "")
     End Sub
 
     ''' <summary>
@@ -1325,7 +1325,7 @@ Friend Class CostControl_Form
 
     Private Sub TXT_MaxInitialCost_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_MaxInitialCost.Leave
         ' The Max Initial Cost is range-checked when the focus leaves the box.
-        CheckParameterMagnitude(TXT_MaxInitialCost, "Max Initial Cost", 0, poweruptoEnum, 0, numType, False, False, True, "")
+        CheckParameterMagnitude(TXT_MaxInitialCost, "Max Initial Cost", 0, poweruptoEnum, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, False, False, True, "")
     End Sub
 
     ''' <summary>

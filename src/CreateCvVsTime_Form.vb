@@ -363,7 +363,7 @@ Friend Class CreateCvVsTime_Form
     If Me.OPT_Type_UserDefined.Checked Then
 
       LocalPctOpen.ClearAllXYData()
-      LocalPctOpen.ResetNumYGroups()
+      LocalPctOpen.ResetNumYGroups(1)
       Me.FullOpenCv = 0
       With Me.GRD_CvVsOpenPercent
         For Me.nRow = 1 To .Rows - 1
@@ -588,7 +588,7 @@ Friend Class CreateCvVsTime_Form
     Me.GRD_CvVsTime.Clear()
     SetCvVsTimeGridHeaders()
     LocalCvVsTime.ClearAllXYData()
-    LocalCvVsTime.ResetNumYGroups()
+    LocalCvVsTime.ResetNumYGroups(1)
   End Function
   Private Function ClearCvVsOpenPctGrid()
     ' Both grids are frozen because ClearCvVsTimeGrid below also redraws the time grid.
@@ -597,7 +597,7 @@ Friend Class CreateCvVsTime_Form
     GRD_CvVsOpenPercent.Clear()
     SetCvVsOpenPercentGridHeaders()
     LocalPctOpen.ClearAllXYData()
-    LocalPctOpen.ResetNumYGroups()
+    LocalPctOpen.ResetNumYGroups(1)
 
     ' Only in user-defined mode is the full-open value derived from the table, so only there is it
     ' cleared along with the table.
@@ -1296,7 +1296,7 @@ Friend Class CreateCvVsTime_Form
       ' The data set is rebuilt from the formatted grid text, so it holds the rounded display
       ' values rather than the raw profile values.
       LocalPctOpen.ClearAllXYData()
-      LocalPctOpen.ResetNumYGroups()
+      LocalPctOpen.ResetNumYGroups(1)
       With Me.GRD_CvVsOpenPercent
         For Me.nRow = 1 To .Rows - 1
           If IsNumeric(.TextMatrix(Me.nRow, 1)) Then

@@ -58,7 +58,7 @@ Partial Friend Class CurveFit_Form
                 Else
                     sMessage.Append(.ImpellerDia.ToString)
                     sMessage.Append(" ")
-                    sMessage.AppendLine(GetCustomDisplayUnit(UnitType.utImpellerDiameter, .ImpellerDiaUnits.Trim))
+                    sMessage.AppendLine(GetCustomDisplayUnit(10, .ImpellerDiaUnits.Trim))
                 End If
             End If
 

@@ -143,7 +143,7 @@ Partial Friend Class CurveFit_Form
                     ' otherwise the temporary set stays empty.
                     If ObjectIndex > 0 Then
                         'Build strings.
-                        Dim NewString As String = RawDataManager.Item(ObjectIndex).BuildDataSetData(True)
+                        Dim NewString As String = RawDataManager.RawDataSet(ObjectIndex).BuildDataSetData(True)
                         Dim Pos As Integer = 1
                         .cTempRawDataObj.ParseDataSetData(NewString, Pos, True)
                         .cTempRawDataObj.TempObjIndex = ObjectIndex

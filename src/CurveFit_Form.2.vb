@@ -59,6 +59,7 @@ Partial Friend Class CurveFit_Form
 
     End Sub
 
+    Private Shadows isDisposed As Boolean ' set once by Dispose(True); Form.IsDisposed is read-only
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

@@ -375,10 +375,10 @@ Partial Friend Class CurveFit_Form
 		LoadCurveFitComponents()
 
 		If (IsVariableK) Then
-			Me.ItemSelectedToFitCurve = 6
+			Me.ItemSelectedToFitCurve(6) = True
 		Else
 			' set default to drop down and no density correction
-			Me.ItemSelectedToFitCurve = 3
+			Me.ItemSelectedToFitCurve(3) = True
 		End If
 
 		LoadFlag = False
@@ -675,7 +675,7 @@ Partial Friend Class CurveFit_Form
 		' place option box at appropriate selected
 		LoadCurveFitComponents()
 
-		ItemSelectedToFitCurve = 27
+		ItemSelectedToFitCurve(27) = True
 
 		' Cleared only after ItemSelectedToFitCurve is set, as in the junction routine.
 		LoadFlag = False

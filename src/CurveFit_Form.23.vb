@@ -261,18 +261,18 @@ Partial Friend Class CurveFit_Form
             ' absolute pressure unit is shown.
             If UnitsExist(SourceFluidObj.PcUnits) Then
                 .set_TextMatrix(3, 1, CStr(SourceFluidObj.PC))
-                .set_TextMatrix(3, 2, GetCustomDisplayUnit(UnitFamily.Pressure_Absolute, SourceFluidObj.PcUnits))
+                .set_TextMatrix(3, 2, GetCustomDisplayUnit(12, SourceFluidObj.PcUnits))
             Else
-                .set_TextMatrix(3, 2, GetCustomDisplayUnit(UnitFamily.Pressure_Absolute, ParameterData.PreferredUnits(UnitFamily.Pressure_Absolute)))
+                .set_TextMatrix(3, 2, GetCustomDisplayUnit(12, ParameterData.PreferredUnits(12)))
             End If
             CommonControls.SetGridCellColor(GRD_FluidConstants, OptionalColor, 3, 1) 'value
             .Cell(CellPropertySettings.flexcpData, 3, 2) = 1 'units
 
             If UnitsExist(SourceFluidObj.TcUnits) Then
                 .set_TextMatrix(4, 1, CStr(SourceFluidObj.TC))
-                .set_TextMatrix(4, 2, GetCustomDisplayUnit(UnitFamily.Temperature, SourceFluidObj.TcUnits))
+                .set_TextMatrix(4, 2, GetCustomDisplayUnit(7, SourceFluidObj.TcUnits))
             Else
-                .set_TextMatrix(4, 2, GetCustomDisplayUnit(UnitFamily.Temperature, ParameterData.PreferredUnits(UnitFamily.Temperature)))
+                .set_TextMatrix(4, 2, GetCustomDisplayUnit(7, ParameterData.PreferredUnits(7)))
             End If
 
             CommonControls.SetGridCellColor(GRD_FluidConstants, OptionalColor, 4, 1) 'value

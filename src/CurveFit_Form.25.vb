@@ -221,7 +221,7 @@ Partial Friend Class CurveFit_Form
     Private Sub LoadEditPipeData()
         Dim bResult As Boolean
         TXT_Name.Text = mvarMaterialObj.Name
-        CommonControls.EnableTextBox(TXT_Name)
+        CommonControls.EnableTextBox(TXT_Name, False)
         TXT_MaxTemp.Text = CStr(mvarMaterialObj.MaxTemp)
         TXT_MinTemp.Text = CStr(mvarMaterialObj.MinTemp)
         ' Density is shown only when positive, its units exist, and the combo accepted those
@@ -263,7 +263,7 @@ Partial Friend Class CurveFit_Form
         mvarConfigType = pumpconfigtype.configOther
         mvarCurrentConfig = 0
 
-        LoadUserEngDBCombo(CMB_DataBase, 0)
+        LoadUserEngDBCombo(CMB_DataBase, 0, True)
         ' SourceInsulationObj is read here before any Nothing check, so callers pass it even
         ' though it is Optional.
         CMB_DataBase.RENVEVIAListSetSelectedItem(SourceInsulationObj.DBSourceNum)
@@ -465,7 +465,7 @@ Partial Friend Class CurveFit_Form
     Private Sub LoadEditInsulationData()
         Dim bResult As Boolean
         TXT_Name.Text = mvarInsulationObj.Name
-        CommonControls.EnableTextBox(TXT_Name)
+        CommonControls.EnableTextBox(TXT_Name, False)
         TXT_MaxTemp.Text = CStr(mvarInsulationObj.MaxTemp)
         TXT_MinTemp.Text = CStr(mvarInsulationObj.MinTemp)
         ' Same density rule as for pipe materials: positive value, known units, and a successful

@@ -688,7 +688,7 @@ Partial Friend Class CurveFit_Form
                 CMB_SolidConductivityUnits.Visible = False
                 LBL_PropNote.Visible = True
                 TAB_PumpData.TabVisible = True
-                TAB_Data.SelectedIndex = Constants.Zero
+                TAB_Data.SelectedIndex = 0
         End Select
     End Sub
 

@@ -553,7 +553,7 @@ Partial Friend Class DBCreate_Cost_Form
         If sIndex > 0 Then
             With PipeMaterialList(mIndex).PipeSize(sIndex)
                 For i = 1 To .NumTypes
-                    AllTypes = AllTypes & SepStr & MSTTrimSTD(.get_PipeType(i).Name)
+                    AllTypes = AllTypes & SepStr & MSTTrimSTD(.PipeType(i).Name)
                 Next i
             End With
         Else

@@ -11,6 +11,9 @@ Imports CodeBase.DatabaseObject
 Partial Friend Class DBManage_Material_Form
     Inherits System.Windows.Forms.Form
 
+    ' Material whose physical properties were last shown (see LoadMaterialInListView).
+    Private LocalCurrIndex As Integer
+
     ''' <summary>
     ''' The event node must not be Nothing, because its child count drives the tree buttons. A zero
     ''' index means that level is not selected. A type needs size and material indices, and a size

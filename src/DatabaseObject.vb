@@ -1374,7 +1374,7 @@ Friend Class DatabaseObject
         If EXE_Mode Then On Error Resume Next
 
         Dim jj As Integer
-        For jj = 1 To JctType.JctTypeEnum.LAST_COMPONENTObj
+        For jj = 1 To GlobalDeclarations.JunctionTypeEnum.MaxJctType
             If IsJctTypeValidForApp(jj) Then
                 Call FindHeading(FileNum, AllJctTypeObj.GetCustomHeader(jj), ErrFlag, False, False)
                 If ErrFlag = 0 Then Exit Sub

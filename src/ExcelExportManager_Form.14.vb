@@ -596,7 +596,7 @@ Partial Friend Class ExcelExportManager_Form
                     Case 5
                         ' Column 5 of this row holds the item text. Only the two exact titles
                         ' below widen the export.
-                        Dim value As Object = GRD_ExportObjs.ColumnCollection(5)(CInt(CurrentGridRow))
+                        Dim value As Object = GRD_ExportObjs.TextMatrix(CInt(CurrentGridRow), 5)
                         If value = "All General Area Information" Then
                             ' This gives one row per line of the general output list, less one for
                             ' the zero-based offset. EndRow stays 0, so the export is a single

@@ -1469,7 +1469,7 @@ Friend Class Fluid
         FileOpen(file_num, FluidFileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
 
 
-        DBObj = ComponentData.DatabaseObj(Folder.FolderFluids)
+        DBObj = ComponentData.DatabaseObj(DBSourceNum)
         DBTitle = DBObj.GetDBSectionHeader(1, False)
 
         ' After the heading, the count line gives how many data lines follow, and exactly that

@@ -547,8 +547,8 @@ Module GISImport
                                 ConvertDataFromShapefile("Assigned Flow", ConvertedData, ShapeObject.GetFieldData(EGISWrapperJunctions.GetAssignedFlowRateIndex), "Single", ShapeObject.GetShapeIndex, EGISWrapperJunctions.ShapeFileObjectType, EGISWrapperJunctions.JunctionObjectType)
                                 If ConvertedData IsNot Nothing Then
                                     With JunctionObject.JPump
-                                        .PumpType = PumpData.PumpTypeEnum.AssignedFlow
-                                        .ControlType = PumpData.ControlTypeEnum.None
+                                        .PumpType = PumpTypeEnum.PumpTypeVolFlow
+                                        .ControlType = PumpCtrlTypeEnum.PumpCtrlTypeNone
                                         .ControlValue = 0
                                         .ControlUnits = "None"
                                         .Speed = -1

@@ -3,6 +3,9 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module GlobalDeclarations
+    ''' <summary>Item indexes of GraphData_Form's profile combos (designer: cmb_ProfilePathType "Plot Single Path" is 0; cmb_ProfileMaxMin "Maximum" is 2).</summary>
+    Public Const olPipePath As Integer = 0
+    Public Const olMaxProfile As Integer = 2
     ''' <summary>Used in Scenario.vb.</summary>
     Public Enum AccessTypeEnum
         READ_ONLY_ACCESS

@@ -220,7 +220,7 @@ Public Class GraphAnnotationProperties_UC
         Else
             CurrentAnnotations(0).ShowInAllScenarios = AllScenarios.None
             For ai = 1 To ScenarioMgr.NumberOfSelectedScenarios
-                CurrentAnnotations(0).AddScenario((ScenarioMgr.Scenario(ScenarioMgr.SelectedScenarioIndex(ai)).FullPath))
+                CurrentAnnotations(0).AddScenario((ScenarioMgr.Scenario(ScenarioMgr.SelectedScenarios(ai)).FullPath))
             Next
         End If
         'reset flags for selected scenarios

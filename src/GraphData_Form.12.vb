@@ -228,7 +228,7 @@ Partial Friend Class GraphData_Form
         Dim PreviousUnits As String
         Dim Changed As Boolean
         Dim Selected As Integer
-        Dim tmpOutputParam As OutputParameterEnum
+        Dim tmpOutputParam As Integer
 
         Dim ComponentType As ComponentData.objtypesEnum
         Dim udtOutputParam As OutputParameter

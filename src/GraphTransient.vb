@@ -670,11 +670,11 @@ Friend Class GraphTransient
                                         ' call is given targetAlert.
                                         If ProfilePlots.Item(Jj) = paramValEnum.paramValDesignAlertMax Then
 
-                                            ExistsFlag = PipeObj.Item(Pipeindex).DesignAlertExists_FathomArrow(OutputParam, MaxMinEnum.MaxFlag, MaxMin, sourceAlert)
+                                            ExistsFlag = PipeObj(Pipeindex).DesignAlertExists_FathomArrow(OutputParam, MaxMinEnum.MaxFlag, MaxMin, sourceAlert)
 
                                         Else
 
-                                            ExistsFlag = PipeObj.Item(Pipeindex).DesignAlertExists_FathomArrow(OutputParam, MaxMinEnum.MinFlag, MaxMin, targetAlert)
+                                            ExistsFlag = PipeObj(Pipeindex).DesignAlertExists_FathomArrow(OutputParam, MaxMinEnum.MinFlag, MaxMin, targetAlert)
                                         End If
 
                                         ' DesignAlerts needs four entries. Entries 0 and 1 hold
@@ -1251,7 +1251,7 @@ CONTINUE_TIME_STEP:
             With ProfileFlowPaths(tempPlotFlowPathIndex)
                 For II As Integer = 1 To .NumPipes
                     Pipeindex = .Pipeindex(II)
-                    ObjIndex = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, PipeObj.Item(Pipeindex).Number, 0)
+                    ObjIndex = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, PipeObj(Pipeindex).Number, 0)
 
                     tempPtsPerProfileFlowPath = tempPtsPerProfileFlowPath + TransOutFile.GetNumAxPointsForPipe(ObjIndex, 0, TimeStep)
                 Next

@@ -12,6 +12,12 @@ Partial Module Graphics
 
     Partial Public Structure VisualPrefInfo
 
+        ''' <summary>VRParamFilter values, as VisualReportControl_Form stores them: 0 Output Control parameters, 1 all available.</summary>
+        Public Enum VRFilter
+            OutputControlParameters = 0
+            AllAvailableParams = 1
+        End Enum
+
         ''' <summary>
         ''' Builds "VR", then "Transient" for transient output only, then the keyword, then "Input"
         ''' or "Output", then "= " and the count. Each requirement then adds ",ID", and one space

@@ -412,7 +412,7 @@ Partial Module Graphics
             End If
 
             Dim SummedStubs As Integer() = {RightUpStubs.Count, LeftUpStubs.Count, LeftDownStubs.Count, RightDownStubs.Count}
-            Dim IsTee As Boolean = (JctObj(jctIndex).JTeeWye.TYType = TeeWye.tyType.Tee)
+            Dim IsTee As Boolean = (JctObj(jctIndex).JTeeWye.TYType <> TeeWye.TeeWyeTypeIntEnum.typeWye)
 
             Dim CannotCorrect As Boolean = False
             Dim totalPipes As Integer = 0

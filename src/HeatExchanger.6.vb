@@ -381,13 +381,13 @@ Partial Friend Class HeatExchanger
             Case Junction.ModelDataEnum.mDHeatTransientRepeat
                 If ComponentData.ShowTransientFeatures() Then
                     ' Only element 0 is checked. Any value other than NO counts as repeating.
-                    If mvarRepeatTransient(0) <> GlobalDeclarations.NO Then Return "Yes" Else Return "No"
+                    If mvarRepeatTransient(0) <> 0 Then Return "Yes" Else Return "No"
                 End If
             Case Junction.ModelDataEnum.mDHeatTransientAbsoluteTime
                 If ComponentData.ShowTransientFeatures() Then
                     ' NO means times are measured from the start time. Any other value means they
                     ' are tied to an event.
-                    If AbsoluteTime = GlobalDeclarations.NO Then Return "Start Time" Else Return "Event"
+                    If AbsoluteTime = 0 Then Return "Start Time" Else Return "Event"
                 End If
             Case Junction.ModelDataEnum.mDHeatTransientStartEvent
                 If ComponentData.ShowTransientFeatures() Then

@@ -370,7 +370,7 @@ Partial Friend Class HeatExchanger_Form
                     ' With no tube type, the stored diameter is shown in its stored units. Those
                     ' units are added to the list as a custom entry if the list lacks them.
                     If UnitsExist(.TubeIDUnits) Then
-                        CustomUnits = GetCustomDisplayUnit(UnitType.ePipeDiameter, .TubeIDUnits)
+                        CustomUnits = GetCustomDisplayUnit(10, .TubeIDUnits)
                         something = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, .TubeIDUnits, False, False, False)
                         If Not something Then
                             CMB_InnerDiameterUnits.RENVEVIAListAdd(CustomUnits, .TubeIDUnits, -1)

@@ -6,6 +6,8 @@ Option Explicit On
 ''' recomputed only while its units are recognised.
 ''' </summary>
 Friend Class HeatTransferResistance
+    ' Indexes of a pipe's HTResistance(): 1 is the internal film, 2 to 5 the layers outward, 6 the ambient film.
+    Friend Const OUTER_LAYER_1 As Integer = 2, OUTER_LAYER_2 As Integer = 3, OUTER_LAYER_3 As Integer = 4, OUTER_LAYER_4 As Integer = 5, AMBIENT_FILM As Integer = 6
     Friend ResistanceType As Integer
     Friend Applied As Integer
     Private mvarThickness As Single

@@ -134,9 +134,9 @@ Partial Module ImpulseImport
             ' Slot 0 is cleared and filled before slot 1, so the two data sets must appear in that
             ' order in the string.
             .ClearAllTransientData(0, False, 1)
-            .TransientDataInfo(0).ParseDataSetData(DataString, IPos, True)
+            .TransientData(0).ParseDataSetData(DataString, IPos, True)
             .ClearAllTransientData(1, False, 1)
-            .TransientDataInfo(1).ParseDataSetData(DataString, IPos, True)
+            .TransientData(1).ParseDataSetData(DataString, IPos, True)
             ' These two reads only move IPos past fields this record does not store, so that
             ' PctOpen is read from its own position.
             GetBooleanData(DataString, IPos, SepType, BooleanData, ErrFlag)
@@ -437,9 +437,9 @@ Partial Module ImpulseImport
                     .EventSecondObject(jj) = IntegerData
                 Next jj
                 .ClearAllTransientData(0, False)
-                .TransientDataInfo(0).ParseDataSetData(DataString, IPos, True)
+                .TransientData(0).ParseDataSetData(DataString, IPos, True)
                 .ClearAllTransientData(1, False)
-                .TransientDataInfo(1).ParseDataSetData(DataString, IPos, True)
+                .TransientData(1).ParseDataSetData(DataString, IPos, True)
             End If
 
         End With

@@ -119,7 +119,7 @@ Friend Class InsulationMaterialThermal
                                                     With PipeMaterialList(procIndexMat).PipeSize(ProcIndexSize).PipeType(pTypeIndex)
                                                         'Get rid of the source
                                                         dsn = .InsulationDataSetIndex(MatName, -1, True)
-                                                        MatName = .InsulationMaterialName(dsn)
+                                                        MatName = .InsulationDescription(dsn)
                                                     End With
                                                 End If
                                                 cndx = ConductivitySourceIndex(MatName, 1)
@@ -244,7 +244,7 @@ Friend Class InsulationMaterialThermal
                                         ' the polynomial gives Btu/hr-ft-R while temperature stays
                                         ' in the material's native units. For example, with a
                                         ' factor of 0.5, constants 2 and 0.1 become 1 and 0.05.
-                                        mvarConductivityCurveFitConstant(i - 1, mvarNumMaterials) = Convert_To_Btu_p_hr_ft_R(.PropertyUnits(1)) * .ConductivityCurveFitConstant(1, i - 1)
+                                        mvarConductivityCurveFitConstant(i - 1, mvarNumMaterials) = Convert_To_Btu_p_hr_ft_R(.PropertyUnits(1)) * .CurveFitConstant(1, i - 1)
                                     Next
                                 Else
                                     ' With units missing, the warning is shown once per material
@@ -282,7 +282,7 @@ Friend Class InsulationMaterialThermal
                                         mvarNumConductivityCurveFitConsts(mvarNumMaterials) = .NumCurveFitConsts(1)
                                         If UnitsExist(.PropertyUnits(1)) Then
                                             For i = 1 To mvarNumConductivityCurveFitConsts(mvarNumMaterials)
-                                                mvarConductivityCurveFitConstant(i - 1, mvarNumMaterials) = Convert_To_Btu_p_hr_ft_R(.PropertyUnits(1)) * .ConductivityCurveFitConstant(1, i - 1)
+                                                mvarConductivityCurveFitConstant(i - 1, mvarNumMaterials) = Convert_To_Btu_p_hr_ft_R(.PropertyUnits(1)) * .CurveFitConstant(1, i - 1)
                                             Next
                                         Else
                                             AllDataOK = False

@@ -208,7 +208,7 @@ Module JoinPipes
                         K = 0
                     End If
                 Case JunctionTypeEnum.AREA_CHANGE
-                    K = Junction.JAreaChange.KAssumeSlope(diaChangeEnum.diaInput)
+                    K = Junction.JAreaChange.LossValue(diaChangeEnum.diaInput)
                 Case JunctionTypeEnum.ELBOW
                     K = Junction.JElbow.LossValue(diaChangeEnum.diaInput)
                 Case JunctionTypeEnum.ORIFICE
@@ -235,7 +235,7 @@ Module JoinPipes
                 Case JunctionTypeEnum.SCREEN_LOSS
                     K = Junction.JScreen.LossValue(diaChangeEnum.diaInput)
                 Case JunctionTypeEnum.GENCOMP
-                    K = Junction.JGenComp.GenCompK(diaChangeEnum.diaInput)
+                    K = Junction.JGenComp.LossValue(diaChangeEnum.diaInput)
                 Case Else
                     K = 0
             End Select

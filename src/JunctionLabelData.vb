@@ -38,7 +38,7 @@ Class JunctionLabelData
 
         If objType1 = objType2 Then
             Dim propInfo = obj1.GetType().GetProperties
-            For Each pi In propInfo
+            For Each pi As System.Reflection.PropertyInfo In propInfo
                 Dim value1 = pi.GetValue(obj1, Nothing)
                 Dim value2 = pi.GetValue(obj2, Nothing)
 

@@ -131,4 +131,39 @@ Partial Module Junction_Mod
         Return ""
     End Function
 
+    ''' <summary>
+    ''' Fill a combo with the elbow 3-K types, each item's value being its type number.
+    ''' </summary>
+    Friend Sub LoadDarby3KLossTypeText_Elbows(ByRef Combo As RENVEVIAComboBox)
+        Combo.BindStart()
+        For I As Integer = 0 To darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser
+            Combo.RENVEVIAListAdd(Darby3KLossTypeText_Elbows(I), I)
+        Next
+        Combo.BindEnd()
+    End Sub
+
+    Friend Sub LoadDarby3KLossTypeText_Valves(ByRef Combo As RENVEVIAComboBox)
+        Combo.BindStart()
+        For I As Integer = 0 To darby3KLossTypeValveEnum.darby3KLossTypeValveUser
+            Combo.RENVEVIAListAdd(Darby3KLossTypeText_Valves(I), I)
+        Next
+        Combo.BindEnd()
+    End Sub
+
+    Friend Sub LoadEquivLengthLossTypeText_Elbows(ByRef Combo As RENVEVIAComboBox)
+        Combo.BindStart()
+        For I As Integer = 0 To equivLengthLossTypeElbowEnum.equivLengthLossTypeElbowUser
+            Combo.RENVEVIAListAdd(EquivLengthLossTypeText_Elbows(I), I)
+        Next
+        Combo.BindEnd()
+    End Sub
+
+    Friend Sub LoadEquivLengthLossTypeText_Valves(ByRef Combo As RENVEVIAComboBox)
+        Combo.BindStart()
+        For I As Integer = 0 To equivLengthLossTypeValveEnum.equivLengthLossTypeValveUser
+            Combo.RENVEVIAListAdd(EquivLengthLossTypeText_Valves(I), I)
+        Next
+        Combo.BindEnd()
+    End Sub
+
 End Module

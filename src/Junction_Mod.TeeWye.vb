@@ -18,6 +18,7 @@ Partial Friend Class TeeWye_Form
         InitializeComponent()
     End Sub
 
+    Private bar As Boolean ' set once by Dispose(True)
     'Component overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

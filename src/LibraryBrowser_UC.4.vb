@@ -57,7 +57,7 @@ Partial Public Class LibraryBrowser_UC
                                             ' Coefficients are lettered from ASCII 97: N = 0 gives
                                             ' "a" and N = 4 gives "e", matching the a to e terms
                                             ' of the fourth-order formula above.
-                                            LSB_LibraryInfo.Items.Add(Convert.ToChar(97 + N) & "= " & vbTab & ToSTR(.m(Index, N)))
+                                            LSB_LibraryInfo.Items.Add(Convert.ToChar(97 + N) & "= " & vbTab & ToSTR(.CurveFitConstant(Index, N)))
                                         Next
                                     End If
                                 Case GlobalDeclarations.cfTypeEnum.cfPoints
@@ -82,7 +82,7 @@ Partial Public Class LibraryBrowser_UC
                         LSB_LibraryInfo.Items.Add(GetInsulationPropertyText(Index, False) & ":")
                         If Index <> 0 Then
                         Else
-                            LSB_LibraryInfo.Items.Add(GetInsulationPropertyText(Index, True) & " = " & ToSTR(.m(Index, 0)) & " (" & .PropertyUnits(Index) & ")")
+                            LSB_LibraryInfo.Items.Add(GetInsulationPropertyText(Index, True) & " = " & ToSTR(.CurveFitConstant(Index, 0)) & " (" & .PropertyUnits(Index) & ")")
                         End If
                     Else    'property not used
                         'nothing to add

@@ -472,7 +472,7 @@ Partial Friend Class MDI_Form
         For Each PipeID As Integer In SelectedObjs.GetSelectedPipes
             ' Pipes are left unchanged in these applications, matching the popup, which hides pipe
             ' items for them.
-            If GetAppNumber("") <> ArrowLib.ApplicationEnum.BlockValve AndAlso GetAppNumber("") <> ArrowLib.ApplicationEnum.JetTankerUnloading Then
+            If GetAppNumber("") <> ApplicationEnum.BlockValve AndAlso GetAppNumber("") <> ApplicationEnum.JetTankerUnloading Then
 
                 PipeObj(PipeID).SpecialCondition = ActionToTake
                 PipeObj(PipeID).UpdateLabel(True)

@@ -138,7 +138,7 @@ Partial Module ModelData_Mod
                             'Reset for currently processed item
                             EndIndex = 1
                             'Set the sorting category
-                            Dim LossCat As FittingLossItem.addlossCatEnum = .LossCat(j)
+                            Dim LossCat As FittingLossItem.addlossCatEnum = .LossCategory(j)
                             Dim TypeName As String
 
                             'Need to handle cases differently. Category 10 is used for manual -K.

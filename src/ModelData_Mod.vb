@@ -33,7 +33,7 @@ Partial Module ModelData_Mod
         Dim LossCounter As Integer
         With PipeObj(PipeIndex).AddLossObj
             For LossCounter = 1 To .NumAddLosses
-                LossCat = .LossCat(LossCounter)
+                LossCat = .LossCategory(LossCounter)
                 ' A LossIndex of 0 is not used to look up AddLossMgr.AddLossItem. Such losses are
                 ' named like special ones, by category and LossID.
                 If LossCat = FittingLossItem.addlossCatEnum.addlossCatSpecial Or .LossIndex(LossCounter) = 0 Then

@@ -1205,7 +1205,7 @@ NextNode:
     End Function
 
     Private Function DIAG_Gen_ViscosityModelNotNewtonian() As Boolean
-        Return (SystemData.ViscosityData.ViscosityModel <> zViscosityModel.viscosityNewtonian)
+        Return (SystemData.ViscosityData.chb <> zViscosityModel.viscosityNewtonian)
     End Function
 
     Private Function DIAG_Gen_NFPAEnabled() As Boolean
@@ -1412,8 +1412,8 @@ NextNode:
 
             ' Only Power Law and Bingham Plastic pipes are tested. The threshold is strict, so
             ' exactly 100,000 passes.
-            If (PipeObj(PipeIndex).ViscosityData.ViscosityModel = zViscosityModel.viscosityNonNewtonianPowerLaw) OrElse
-               (PipeObj(PipeIndex).ViscosityData.ViscosityModel = zViscosityModel.viscosityNonNewtonianBingham) Then
+            If (PipeObj(PipeIndex).ViscosityData.chb = zViscosityModel.viscosityNonNewtonianPowerLaw) OrElse
+               (PipeObj(PipeIndex).ViscosityData.chb = zViscosityModel.viscosityNonNewtonianBingham) Then
                 Reynolds = TransOutFile.GetSingleValue(TransObjTypeEnum.TransObjTypePipe, SteadyIndex, 89)
                 ReturnTest = (Reynolds > 100000)
             Else

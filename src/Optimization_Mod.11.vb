@@ -203,12 +203,12 @@ Partial Module Optimization_Mod
                             ' parameter number are saved per column so the violation messages can
                             ' find them again.
                             ColPosition = ConstraintSetRow(ConstraintSetNum) + k - 1
-                            RowData = PipeConstraints.ConstraintTypeName(.ConstraintSet(k))
+                            RowData = PipeConstraints.ConstraintTypeName(.ConstraintIndex(k))
                             RowData = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, RowData, "", "", "", "", "", "")
 
                             ' The sign of this value sets the header prefix. A negative value
                             ' prefixes ">", a positive one "<", and zero shows the value alone.
-                            lngStatus = PipeConstraints(.ConstraintSet(k))
+                            lngStatus = PipeConstraints(.ConstraintIndex(k))
                             If lngStatus < 0 Then
                                 RowData = RowData & vbNewLine & "> " & .ConstraintValue(k) & " " & GetCustomDisplayUnit(.ConstraintUnitType(k), .ConstraintUnits(k))
                             ElseIf lngStatus > 0 Then
@@ -257,8 +257,8 @@ Partial Module Optimization_Mod
                                     ' closed. Its other cells are set to -1 and the -1.0E+30
                                     ' marker, the same as when the pipe lacks the set.
                                     If (Not PipeClosed(TablePosition)) Or _
-                                            PipeConstraints.ConstraintValidClosed(.ConstraintSet(k)) Then
-                                        ConstraintType = PipeConstraints.ConstraintType(.ConstraintSet(k))
+                                            PipeConstraints.ConstraintValidClosed(.ConstraintIndex(k)) Then
+                                        ConstraintType = PipeConstraints.ConstraintType(.ConstraintIndex(k))
                                         If DisplayInput Then
                                             ConstraintValue = GetConstraintInputValue(ConstraintType, .ConstraintValue(k), .ConstraintUnits(k))
                                             ConstraintInputModelUnit = "None"
@@ -266,7 +266,7 @@ Partial Module Optimization_Mod
                                         Else
                                             ConstraintValue = .ConstraintValue(k)
                                             ConstraintInputModelUnit = .ConstraintUnits(k)
-                                            DisplayInputUnitType = PipeConstraints.ConstraintUnitType(.ConstraintSet(k))
+                                            DisplayInputUnitType = PipeConstraints.ConstraintUnitType(.ConstraintIndex(k))
                                         End If
                                         CalcConstraintValue_Arrow(ConstraintType, PipeNumber, ConstraintValue, .ConstraintUnits(k), DisplayInput, DisplayInputUnitType, ConstraintInputModelUnit, ConstraintInputDisplay, ConstraintStatus, False, True)
 
@@ -419,7 +419,7 @@ Partial Module Optimization_Mod
                     Dim MessageData As New List(Of String)
                     MessageData.Add(ToSTR(RowPipeNumber(TablePosition)))
                     With PipeConstraints.ConstraintSet(ConstraintSetNumOfPipe(ColPosition))
-                        MessageData.Add(PipeConstraints.ConstraintTypeName(.ConstraintSet(ConstraintNumOfPipe(ColPosition))))
+                        MessageData.Add(PipeConstraints.ConstraintTypeName(.ConstraintIndex(ConstraintNumOfPipe(ColPosition))))
                         If Not DisplayInput Then
                             ConstraintMinMeasure = ConstraintOutValue(TablePosition, ColPosition)
                             ' A single value is formatted with itself as both min and max, because

@@ -153,7 +153,7 @@ Partial Module Optimization_Mod
                                         ' This Exit For leaves only the parameter loop; the check
                                         ' below then leaves the set loop once the junction is
                                         ' listed.
-                                        If ConstraintMgr.ConstraintValidClosed(.Constraint(j)) Then
+                                        If ConstraintMgr.ConstraintValidClosed(.ConstraintIndex(j)) Then
                                             JctHasConstraintsToShow = True
                                             Exit For
                                         End If
@@ -253,12 +253,12 @@ Partial Module Optimization_Mod
                     With ConstraintMgr.ConstraintSet(i)
                         For j = 1 To .NumConstraintParams
                             RWConstraintLocation = GridConstraintLocation(i) + j - 1
-                            iStr = ConstraintMgr.ConstraintTypeName(.Constraint(j))
+                            iStr = ConstraintMgr.ConstraintTypeName(.ConstraintIndex(j))
                             iStr = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, iStr)
 
                             ' The sign of the constraint type sets the header: negative shows ">
                             ' value", positive shows "< value", zero shows the value alone.
-                            Select Case ConstraintMgr(.Constraint(j))
+                            Select Case ConstraintMgr(.ConstraintIndex(j))
                                 Case Is < 0
                                     iStr = iStr & vbNewLine & "> " & .ConstraintValue(j) & " " & GetCustomDisplayUnit(.ConstraintUnitType(j), .ConstraintUnits(j))
                                 Case Is > 0
@@ -304,8 +304,8 @@ Partial Module Optimization_Mod
                                 RWConstraintLocation = GridConstraintLocation(ConstraintSet) + j - 1
                                 ' For a closed junction only parameters valid while closed get a
                                 ' value; the rest are marked not applicable.
-                                If (Not JctIsClosed(k)) Or ConstraintMgr.ConstraintValidClosed(.Constraint(j)) Then
-                                    ConstraintType = ConstraintMgr.ConstraintType(.Constraint(j))
+                                If (Not JctIsClosed(k)) Or ConstraintMgr.ConstraintValidClosed(.ConstraintIndex(j)) Then
+                                    ConstraintType = ConstraintMgr.ConstraintType(.ConstraintIndex(j))
 
                                     If GetInputValue Then
                                         ConstraintValueInOutputUnits = GetConstraintInputValue(ConstraintType, .ConstraintValue(j), .ConstraintUnits(j))
@@ -313,7 +313,7 @@ Partial Module Optimization_Mod
                                     Else
                                         ConstraintValueInOutputUnits = .ConstraintValue(j)
                                         ConstraintUnitsOrig = .ConstraintUnits(j)
-                                        ConstraintUnitType = ConstraintMgr.ConstraintUnitType(.Constraint(j))
+                                        ConstraintUnitType = ConstraintMgr.ConstraintUnitType(.ConstraintIndex(j))
                                     End If
 
                                     ' ConstraintValueOrig and ConstraintViolationOrder are read
@@ -476,7 +476,7 @@ Partial Module Optimization_Mod
 
                     With ConstraintMgr.ConstraintSet(ConstraintToSetMap(RWConstraintLocation))
 
-                        ViolationMessage.Add(ConstraintMgr.ConstraintTypeName(.Constraint(ConstraintToParamMap(RWConstraintLocation))))
+                        ViolationMessage.Add(ConstraintMgr.ConstraintTypeName(.ConstraintIndex(ConstraintToParamMap(RWConstraintLocation))))
                         If Not GetInputValue Then
                             ConstraintValueOrig = MinMaxConstraintValue(k, RWConstraintLocation)
                             ' Passing the value as its own min and max formats it on its own, with

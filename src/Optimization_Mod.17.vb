@@ -48,14 +48,14 @@ Partial Module Optimization_Mod
                     If ObjIndex > 0 Then
                         With PipeConstraints.ConstraintSet(ObjIndex)
                             For Param = 1 To .NumConstraintParams
-                                ObjNum = .ConstraintParamCodes(Param)
+                                ObjNum = .ConstraintIndex(Param)
                                 ' A closed pipe keeps only the constraint parameters flagged as
                                 ' valid when closed. Open pipes keep every parameter. Both
                                 ' operands of Or are always evaluated.
                                 If String.IsNullOrEmpty(PipeObj(PIndex).PipeClosedBy) Or PipeConstraints.ConstraintValidClosed(ObjNum) Then
                                     NumConstraints = NumConstraints + 1
                                     ConstraintPointer(NumConstraints) = PIndex
-                                    ConstraintType(NumConstraints) = PipeConstraints.ConstraintType(.ConstraintParamCodes(Param))
+                                    ConstraintType(NumConstraints) = PipeConstraints.ConstraintType(.ConstraintIndex(Param))
                                     ConstraintInputValues(NumConstraints) = GetConstraintInputValue(ConstraintType(NumConstraints), .ConstraintValue(Param), .ConstraintUnits(Param))
                                     ConstraintInputUserUnits(NumConstraints) = .ConstraintUnits(Param)
                                     ' The object type code tells UpdateConstraintValues where to
@@ -74,7 +74,7 @@ Partial Module Optimization_Mod
         Next PIndex
         'Get the control valve constraints
         MaxParam = CVConstraints.GetMaxParamPerSet
-        For JIndex = 1 To ComponentData.NumberOfComponentTypes(GC.arComponent.carControlValve)
+        For JIndex = 1 To ComponentData.NumberOfComponentTypes(GlobalDeclarations.JunctionTypeEnum.CONTROL_VALVE)
             ' For control valves the pointer is the JctObj index found from the valve tag, not
             ' JIndex. UpdateConstraintValues indexes JctObj with it.
             ObjUnitID = JctIndexFromTag(JctControlValve(JIndex).Number)
@@ -86,10 +86,10 @@ Partial Module Optimization_Mod
                     If ObjIndex > 0 Then
                         With CVConstraints.ConstraintSet(ObjIndex)
                             For Param = 1 To .NumConstraintParams
-                                ObjNum = .ConstraintParamCodes(Param)
+                                ObjNum = .ConstraintIndex(Param)
                                 NumConstraints = NumConstraints + 1
                                 ConstraintPointer(NumConstraints) = ObjUnitID
-                                ConstraintType(NumConstraints) = CVConstraints.ConstraintType(.ConstraintParamCodes(Param))
+                                ConstraintType(NumConstraints) = CVConstraints.ConstraintType(.ConstraintIndex(Param))
                                 ConstraintInputValues(NumConstraints) = GetConstraintInputValue(ConstraintType(NumConstraints), .ConstraintValue(Param), .ConstraintUnits(Param))
                                 ConstraintInputUserUnits(NumConstraints) = .ConstraintUnits(Param)
                                 ConstraintPointerObjType(NumConstraints) = 9
@@ -103,7 +103,7 @@ Partial Module Optimization_Mod
         Next JIndex
         'Pumps 
         MaxParam = PumpConstraints.GetMaxParamPerSet
-        For JIndex = 1 To ComponentData.NumberOfComponentTypes(GC.arComponent.carPump)
+        For JIndex = 1 To ComponentData.NumberOfComponentTypes(GlobalDeclarations.JunctionTypeEnum.PUMP)
             ' As with valves, the pointer is the JctObj index from the pump tag, so pump rows also
             ' resolve through JctObj.
             ObjUnitID = JctIndexFromTag(JctPump(JIndex).Number)
@@ -115,10 +115,10 @@ Partial Module Optimization_Mod
                     If ObjIndex > 0 Then
                         With PumpConstraints.ConstraintSet(ObjIndex)
                             For Param = 1 To .NumConstraintParams
-                                ObjNum = .ConstraintParamCodes(Param)
+                                ObjNum = .ConstraintIndex(Param)
                                 NumConstraints = NumConstraints + 1
                                 ConstraintPointer(NumConstraints) = ObjUnitID
-                                ConstraintType(NumConstraints) = PumpConstraints.ConstraintType(.ConstraintParamCodes(Param))
+                                ConstraintType(NumConstraints) = PumpConstraints.ConstraintType(.ConstraintIndex(Param))
                                 ConstraintInputValues(NumConstraints) = GetConstraintInputValue(ConstraintType(NumConstraints), .ConstraintValue(Param), .ConstraintUnits(Param))
                                 ConstraintInputUserUnits(NumConstraints) = .ConstraintUnits(Param)
                                 ConstraintPointerObjType(NumConstraints) = 17
@@ -144,12 +144,12 @@ Partial Module Optimization_Mod
                             If ObjIndex > 0 Then
                                 With JctConstraints.ConstraintSet(ObjIndex)
                                     For Param = 1 To .NumConstraintParams
-                                        ObjNum = .ConstraintParamCodes(Param)
+                                        ObjNum = .ConstraintIndex(Param)
                                         NumConstraints = NumConstraints + 1
                                         ' Here the pointer is JIndex itself, because this loop
                                         ' already runs over JctObj.
                                         ConstraintPointer(NumConstraints) = JIndex
-                                        ConstraintType(NumConstraints) = JctConstraints.ConstraintType(.ConstraintParamCodes(Param))
+                                        ConstraintType(NumConstraints) = JctConstraints.ConstraintType(.ConstraintIndex(Param))
                                         ConstraintInputValues(NumConstraints) = GetConstraintInputValue(ConstraintType(NumConstraints), .ConstraintValue(Param), .ConstraintUnits(Param))
                                         ConstraintInputUserUnits(NumConstraints) = .ConstraintUnits(Param)
                                         ConstraintPointerObjType(NumConstraints) = 0
@@ -288,9 +288,9 @@ Partial Module Optimization_Mod
 
         NumLinked = 0
         If EXE_Mode Then On Error Resume Next
-        If NumberOfComponentTypes(GC.arComponent.carPump) > 0 Then
-            ReDim LinkedObjects(NumberOfComponentTypes(GC.arComponent.carPump))
-            For JIndex = 1 To NumberOfComponentTypes(GC.arComponent.carPump)
+        If NumberOfComponentTypes(GlobalDeclarations.JunctionTypeEnum.PUMP) > 0 Then
+            ReDim LinkedObjects(NumberOfComponentTypes(GlobalDeclarations.JunctionTypeEnum.PUMP))
+            For JIndex = 1 To NumberOfComponentTypes(GlobalDeclarations.JunctionTypeEnum.PUMP)
                 If JctPump(JIndex).JPump.LinkData = PN.pnLinked Then
                     NumLinked = NumLinked + 1
                     ' The pump's tag is stored. Its display text comes from JctObj through
@@ -324,9 +324,9 @@ Partial Module Optimization_Mod
 
         NumLinked = 0
         If EXE_Mode Then On Error Resume Next
-        If NumberOfComponentTypes(GC.arComponent.carControlValve) > 0 Then
-            ReDim LinkedObjects(NumberOfComponentTypes(GC.arComponent.carControlValve))
-            For JIndex = 1 To NumberOfComponentTypes(GC.arComponent.carControlValve)
+        If NumberOfComponentTypes(GlobalDeclarations.JunctionTypeEnum.CONTROL_VALVE) > 0 Then
+            ReDim LinkedObjects(NumberOfComponentTypes(GlobalDeclarations.JunctionTypeEnum.CONTROL_VALVE))
+            For JIndex = 1 To NumberOfComponentTypes(GlobalDeclarations.JunctionTypeEnum.CONTROL_VALVE)
                 If JctControlValve(JIndex).JControlValve.LinkData = PN.pnLinked Then
                     NumLinked = NumLinked + 1
                     ' The valve's tag is stored. Its display text comes from JctObj through

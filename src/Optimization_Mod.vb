@@ -430,8 +430,8 @@ Partial Module Optimization_Mod
                         ' "Limits_3".
                         NewSetIndex = .CreateConstraintSet(ConstraintName)
                         'Add a new one parameter constrain Set to the constraint set mgr
-                        newType = .ConstraintType(.ConstraintSet(ISet).idMultiParameterConstraint_Param(IParam))
-                        newTypename = .ConstraintTypeName(.ConstraintSet(ISet).idMultiParameterConstraint_Param(IParam))
+                        newType = .ConstraintType(.ConstraintSet(ISet).ConstraintIndex(IParam))
+                        newTypename = .ConstraintTypeName(.ConstraintSet(ISet).ConstraintIndex(IParam))
                         newValue = .ConstraintSet(ISet).ConstraintValue(IParam)
                         NewUnit = .ConstraintSet(ISet).ConstraintUnits(IParam)
                         'Set the new constraint set name to be the same as the new constraint set
@@ -531,8 +531,8 @@ Partial Module Optimization_Mod
                         ConstraintName = .ConstraintSet(ISet).SetName & "_" & IParam.ToString
                         NewSetIndex = .CreateConstraintSet(ConstraintName)
                         'Add a new one parameter constrain Set to the constraint set mgr
-                        newType = .ConstraintType(.ConstraintSet(ISet).idMultiParameterConstraint_Param(IParam))
-                        newTypename = .ConstraintTypeName(.ConstraintSet(ISet).idMultiParameterConstraint_Param(IParam))
+                        newType = .ConstraintType(.ConstraintSet(ISet).ConstraintIndex(IParam))
+                        newTypename = .ConstraintTypeName(.ConstraintSet(ISet).ConstraintIndex(IParam))
                         newValue = .ConstraintSet(ISet).ConstraintValue(IParam)
                         NewUnit = .ConstraintSet(ISet).ConstraintUnits(IParam)
                         'Set the new constraint set name to be the same as the new constraint set
@@ -620,8 +620,8 @@ Partial Module Optimization_Mod
                         ConstraintName = .ConstraintSet(ISet).SetName & "_" & IParam.ToString
                         NewSetIndex = .CreateConstraintSet(ConstraintName)
                         'Add a new one parameter constrain Set to the constraint set mgr
-                        newType = .ConstraintType(.ConstraintSet(ISet).idMultiParameterConstraint_Param(IParam))
-                        newTypename = .ConstraintTypeName(.ConstraintSet(ISet).idMultiParameterConstraint_Param(IParam))
+                        newType = .ConstraintType(.ConstraintSet(ISet).ConstraintIndex(IParam))
+                        newTypename = .ConstraintTypeName(.ConstraintSet(ISet).ConstraintIndex(IParam))
                         newValue = .ConstraintSet(ISet).ConstraintValue(IParam)
                         NewUnit = .ConstraintSet(ISet).ConstraintUnits(IParam)
                         'Set the new constraint set name to be the same as the new constraint set
@@ -715,8 +715,8 @@ Partial Module Optimization_Mod
                         ConstraintName = .ConstraintSet(ISet).SetName & "_" & IParam.ToString
                         NewSetIndex = .CreateConstraintSet(ConstraintName)
                         'Add a new one parameter constrain Set to the constraint set mgr
-                        newType = .ConstraintType(.ConstraintSet(ISet).idMultiParameterConstraint_Param(IParam))
-                        newTypename = .ConstraintTypeName(.ConstraintSet(ISet).idMultiParameterConstraint_Param(IParam))
+                        newType = .ConstraintType(.ConstraintSet(ISet).ConstraintIndex(IParam))
+                        newTypename = .ConstraintTypeName(.ConstraintSet(ISet).ConstraintIndex(IParam))
                         newValue = .ConstraintSet(ISet).ConstraintValue(IParam)
                         NewUnit = .ConstraintSet(ISet).ConstraintUnits(IParam)
                         'Set the new constraint set name to be the same as the new constraint set

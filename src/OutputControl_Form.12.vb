@@ -205,8 +205,8 @@ Partial Friend Class OutputControl_Form
             For i = 1 To UnitFamily(modeTIME_FIND).NumUnits
                 ' Only time units with current status are offered, and their value is the unit's
                 ' index in the family.
-                If UnitFamily(modeTIME_FIND).get_UnitType(i).Status = UnitStatus.usCurrent Then
-                    .RENVEVIAListAdd(UnitFamily(modeTIME_FIND).get_UnitType(i).AlternateUnit, UnitFamily(modeTIME_FIND).get_UnitType(i).Name, i)
+                If UnitFamily(modeTIME_FIND).UnitType(i).Status = UnitStatus.usCurrent Then
+                    .RENVEVIAListAdd(UnitFamily(modeTIME_FIND).UnitType(i).AlternateUnit, UnitFamily(modeTIME_FIND).UnitType(i).Name, i)
                 End If
             Next i
 

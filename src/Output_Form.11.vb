@@ -483,6 +483,12 @@ right_mouse_end:
     ''' <summary>
     ''' This sub has no Handles clause, so it runs only where it is attached with AddHandler.
     ''' </summary>
+    Private Sub JunctionConstraintsGrid_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Global_MouseDown(sender, e)
+    End Sub
+    ''' <summary>
+    ''' This sub has no Handles clause, so it runs only where it is attached with AddHandler.
+    ''' </summary>
     Private Sub SummaryGrid_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Global_MouseDown(sender, e)
     End Sub

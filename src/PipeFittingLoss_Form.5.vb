@@ -12,26 +12,26 @@ Partial Friend Class PipeFittingLoss_Form
 	Private Sub LoadDataIntoLists()
 		' In EXE mode a failing fill is skipped and the next category still loads.
 		If EXE_Mode Then On Error Resume Next
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatElbow).FillLossGrid(GRD_AddLoss_Bends)
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatValve).FillLossGrid(GRD_AddLoss_Valves)
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatChkValve).FillLossGrid(GRD_AddLoss_CheckValves)
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatOrifice).FillLossGrid(GRD_AddLoss_Orifices)
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatEntExit).FillLossGrid(GRD_AddLoss_EntranceExits)
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatOther).FillLossGrid(GRD_AddLoss_Others)
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatFlange).FillLossGrid(GRD_AddLoss_Flanges)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatElbow).FillLossGrid(GRD_AddLoss_Bends)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatValve).FillLossGrid(GRD_AddLoss_Valves)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatChkValve).FillLossGrid(GRD_AddLoss_CheckValves)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatOrifice).FillLossGrid(GRD_AddLoss_Orifices)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatEntExit).FillLossGrid(GRD_AddLoss_EntranceExits)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatOther).FillLossGrid(GRD_AddLoss_Others)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatFlange).FillLossGrid(GRD_AddLoss_Flanges)
 
 		' load favorites (valves & others only)
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatValve).FillLossTypeCombo(CMB_ValveTypes, True)
-		AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatOther).FillLossTypeCombo(CMB_OtherTypes, True)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatValve).FillLossTypeCombo(CMB_ValveTypes, True)
+		AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatOther).FillLossTypeCombo(CMB_OtherTypes, True)
 
 		' Boxes are only set here, never cleared, so a box checked beforehand stays checked.
-		If AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatElbow).IsAFavoriteSelected Then CHK_ShowFavorites_Bend.Checked = True
-		If AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatValve).IsAFavoriteSelected Then CHK_ShowFavorites_Valve.Checked = True
-		If AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatChkValve).IsAFavoriteSelected Then CHK_ShowFavorites_CheckValve.Checked = True
-		If AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatOrifice).IsAFavoriteSelected Then CHK_ShowFavorites_Orifice.Checked = True
-		If AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatEntExit).IsAFavoriteSelected Then CHK_ShowFavorites_Entrance.Checked = True
-		If AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatOther).IsAFavoriteSelected Then CHK_ShowFavorites_Other.Checked = True
-		If AddLossMgr.AddLossCat(FittingLossItem.addlossCatEnum.addlossCatFlange).IsAFavoriteSelected Then CHK_ShowFavorites_Flange.Checked = True
+		If AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatElbow).IsAFavoriteSelected Then CHK_ShowFavorites_Bend.Checked = True
+		If AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatValve).IsAFavoriteSelected Then CHK_ShowFavorites_Valve.Checked = True
+		If AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatChkValve).IsAFavoriteSelected Then CHK_ShowFavorites_CheckValve.Checked = True
+		If AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatOrifice).IsAFavoriteSelected Then CHK_ShowFavorites_Orifice.Checked = True
+		If AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatEntExit).IsAFavoriteSelected Then CHK_ShowFavorites_Entrance.Checked = True
+		If AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatOther).IsAFavoriteSelected Then CHK_ShowFavorites_Other.Checked = True
+		If AddLossMgr.AddLossCategory(FittingLossItem.addlossCatEnum.addlossCatFlange).IsAFavoriteSelected Then CHK_ShowFavorites_Flange.Checked = True
 
 	End Sub
 
@@ -220,7 +220,7 @@ Partial Friend Class PipeFittingLoss_Form
 										Else
 											' Items listed under Others whose own category is
 											' flange get special text instead of a computed K.
-											If AddLossMgr.AddLossItem(addlossID).Category() = FittingLossItem.addlossCatEnum.addlossCatFlange Then
+											If AddLossMgr.AddLossItem(addlossID).Category = FittingLossItem.addlossCatEnum.addlossCatFlange Then
 												TitleLine = TitleLine & vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
 												TitleLine = TitleLine & vbTab & GRD_AddLoss_Others.TextMatrix(itm, 1)
 												TitleLine = TitleLine & vbTab & GRD_AddLoss_Others.TextMatrix(itm, 1)

@@ -489,7 +489,7 @@ Partial Friend Class PipeFittingLoss_Form
 
             ' The image index tracks the type: 0 for contraction to smaller area, 1 for expansion
             ' to pipe area, 2 for contraction to pipe area, 3 for expansion to larger area.
-            Call .ChangeImage(0)
+            Call .ChangeImage(0, 0)
 
         End With
 
@@ -515,7 +515,7 @@ Partial Friend Class PipeFittingLoss_Form
                 .CurrentAC_K()
             End If
 
-            Call .ChangeImage(1)
+            Call .ChangeImage(1, 0)
 
         End With
 
@@ -542,7 +542,7 @@ Partial Friend Class PipeFittingLoss_Form
             Else
                 .CurrentAC_K()
             End If
-            Call .ChangeImage(2)
+            Call .ChangeImage(2, 0)
 
         End With
 
@@ -570,7 +570,7 @@ Partial Friend Class PipeFittingLoss_Form
                 .CurrentAC_K()
             End If
 
-            Call .ChangeImage(3)
+            Call .ChangeImage(3, 0)
 
         End With
 

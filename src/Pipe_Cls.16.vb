@@ -24,7 +24,7 @@ Partial Friend Class Pipe_Cls
                 ' leave every list untouched.
                 mvarNumCostTypeAmounts = NumCostTypes
                 For I = 1 To NumCostTypes
-                    mvarCostTypeAmount(I) = ResetDblOutputAtt3(Common_Mod.GetSpecialOutputFlags(3, False))
+                    mvarCostTypeAmount(I) = Common_Mod.GetSpecialOutputFlags(3, False)
                     mvarCostTypeDBDesc(I) = ""
                 Next I
 
@@ -34,7 +34,7 @@ Partial Friend Class Pipe_Cls
                 ReDim mvarAddLossCostTypeDBDesc(NumCostTypes)
                 mvarNumAddLossCostTypeAmounts = NumCostTypes
                 For I = 1 To NumCostTypes
-                    mvarAddLossCostTypeAmount(I) = ResetDblOutputAtt3(Common_Mod.GetSpecialOutputFlags(3, False))
+                    mvarAddLossCostTypeAmount(I) = Common_Mod.GetSpecialOutputFlags(3, False)
                     mvarAddLossCostTypeDBDesc(I) = ""
                 Next I
 

@@ -329,10 +329,10 @@ Partial Friend Class Pipe_Cls
 			If Not Spec.ShowDifferencesInLabels Then Exit Sub 'we are done. Exit sub if not showing differences
 
 			Dim CurrScenarioName As String = If(Spec.ShowFullScenarioName, ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).FullPath, ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).Name)
-			' CompareToScenario uses ComparedScenarioIndex; other comparison types use
+			' Explicit comparison (to a chosen scenario) uses ComparedScenarioIndex; other comparison types use
 			' RelativeScenarioIndex.
-			Dim CompScenarioName As String = If(Spec.ShowFullScenarioName, ScenarioMgr.Scenario(If(Spec.ComparisonType = LayerScenarioComparisonSpec.ComparisonTypeEnum.CompareToScenario, Spec.ComparedScenarioIndex, Spec.RelativeScenarioIndex)).FullPath, _
-																		   ScenarioMgr.Scenario(If(Spec.ComparisonType = LayerScenarioComparisonSpec.ComparisonTypeEnum.CompareToScenario, Spec.ComparedScenarioIndex, Spec.RelativeScenarioIndex)).Name)
+			Dim CompScenarioName As String = If(Spec.ShowFullScenarioName, ScenarioMgr.Scenario(If(Spec.ComparisonType = LayerScenarioComparisonSpec.ComparisonMode.Explicit, Spec.ComparedScenarioIndex, Spec.RelativeScenarioIndex)).FullPath, _
+																		   ScenarioMgr.Scenario(If(Spec.ComparisonType = LayerScenarioComparisonSpec.ComparisonMode.Explicit, Spec.ComparedScenarioIndex, Spec.RelativeScenarioIndex)).Name)
 			finStr = LabelText & vbCrLf & CurrScenarioName & " || " & CompScenarioName
 			finStr &= vbCrLf & "---------"
 			For Each Key As String In Spec.PipeDifferencesPerObject(Number).Keys

@@ -143,7 +143,7 @@ Partial Friend Class Pipe_Cls
 					If WavespeedSource = 1 Then
 						If SystemData.VariableProperties = 0 Then
 							Dim fluidProps As New CodeBase.AnalysisSetup.FluidPropertiesData
-							If fluidProps.Status(AnalysisSetup.Section.ALL_SECTIONS_IN_GROUP) <> AnalysisSetup.ComponentStatus.DEFINED Then
+							If fluidProps.Status(AnalysisSetup.Section.ALL_SECTIONS_IN_GROUP) <> AnalysisSetup.Status.Defined Then
 								mvarPropDefString(mvarNumPropDefs) = "Wavespeed - fluid properties are needed to calculate wavespeed" & " - " & "these are entered in the Fluid Properties panel in Analysis Setup"
 							End If
 						Else

@@ -1831,7 +1831,7 @@ ErrorHandler:
 
 
                     'Get K of loss
-                    If .PipeLoss(lossIndex) = cat Then
+                    If .LossCategory(lossIndex) = cat Then
                         ' The category heading is written before the first item of that category.
                         ' An item with quantity 0 leaves TotalQty at 0, so the next item writes
                         ' the heading again.
@@ -1892,11 +1892,11 @@ ErrorHandler:
             For lossIndex = 1 To .NumAddLosses
                 ' Closed-system losses other than LossID 800 are listed with a per-unit K and a
                 ' quantity. LossID 800 entries follow in a separate block.
-                If .PipeLoss(lossIndex) = FittingLossItem.addlossCatEnum.addlossCatClosedSystems And .LossID(lossIndex) <> 800 Then
+                If .LossCategory(lossIndex) = FittingLossItem.addlossCatEnum.addlossCatClosedSystems And .LossID(lossIndex) <> 800 Then
                     If TotalQty = 0 Then
                         ArraySize = ArraySize + 1
                         ReDim Preserve PrintString(ArraySize)
-                        PrintString(ArraySize) = "".PadLeft(5) & ComponentData.AddLossMgr.GetAddLossCatText(CType(.PipeLoss(lossIndex), FittingLossItem.addlossCatEnum), .LossID(lossIndex))
+                        PrintString(ArraySize) = "".PadLeft(5) & ComponentData.AddLossMgr.GetAddLossCatText(CType(.LossCategory(lossIndex), FittingLossItem.addlossCatEnum), .LossID(lossIndex))
                         PrintString(ArraySize) = PrintString(ArraySize) & ":"
                     End If
 
@@ -1920,11 +1920,11 @@ ErrorHandler:
         TotalQty = 0
         With PipeObj(PipeIndex).AddLossObj
             For lossIndex = 1 To .NumAddLosses
-                If .PipeLoss(lossIndex) = FittingLossItem.addlossCatEnum.addlossCatClosedSystems And .LossID(lossIndex) = 800 Then
+                If .LossCategory(lossIndex) = FittingLossItem.addlossCatEnum.addlossCatClosedSystems And .LossID(lossIndex) = 800 Then
                     If TotalQty = 0 Then
                         ArraySize = ArraySize + 1
                         ReDim Preserve PrintString(ArraySize)
-                        PrintString(ArraySize) = "".PadLeft(5) & ComponentData.AddLossMgr.GetAddLossCatText(CType(.PipeLoss(lossIndex), FittingLossItem.addlossCatEnum), .LossID(lossIndex))
+                        PrintString(ArraySize) = "".PadLeft(5) & ComponentData.AddLossMgr.GetAddLossCatText(CType(.LossCategory(lossIndex), FittingLossItem.addlossCatEnum), .LossID(lossIndex))
                         PrintString(ArraySize) = PrintString(ArraySize) & ":"
                     End If
 

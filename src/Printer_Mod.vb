@@ -482,7 +482,7 @@ Module Printer_Mod
 
                                 doc2print.AFTCustomPagePrinting = True
 
-                                For Each arr_UC As Graph_UC In dockTile.Graphs.Values
+                                For Each arr_UC As Graph_UC In dockTile.Graphs
                                     Dim bmp As Bitmap = DirectCast(arr_UC.GraphGetImage(Drawing.Imaging.ImageFormat.Png), Bitmap)
                                     doc2print.AFTCustomPrintObjects.Add(bmp)
                                 Next

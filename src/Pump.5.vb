@@ -326,11 +326,11 @@ Partial Friend Class Pump
             If (IsControlDischargePressurePump Or IsControlSuctionPressurePump) And ControlType <> 0 Then
                 'check for control type
                 Select Case ControlIfExceeded
-                    Case CodeBase.ControlIfExceededEnum.Always
+                    Case GlobalDeclarations.pumpcontrolifexceedsEnum.pumpcontrolifalways
                         FoundVar = AddCheckBoxGridRow(GEGrid, "Control Type", "Always", 0, 107, "", False, "")
-                    Case CodeBase.ControlIfExceededEnum.Above
+                    Case GlobalDeclarations.pumpcontrolifexceedsEnum.pumpcontrolifexceeds
                         FoundVar = AddCheckBoxGridRow(GEGrid, "Control Type", "Only if value above", 0, 107, "", False, "")
-                    Case CodeBase.ControlIfExceededEnum.Below
+                    Case GlobalDeclarations.pumpcontrolifexceedsEnum.pumpcontrolifbelow
                         FoundVar = AddCheckBoxGridRow(GEGrid, "Control Type", "Only if value below", 0, 107, "", False, "")
                 End Select
             End If

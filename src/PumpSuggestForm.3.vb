@@ -457,7 +457,7 @@ Partial Friend Class PumpSuggestForm
                     ' IconRotation, so IconRotation must hold this pump's TempPump index.
                     ' BuildAllPumpArray empties and refills TempPump, so the index only holds for
                     ' pumps from the latest build. Any other curve fit type leaves HeadValue at 0.
-                    HeadValue = TempPump(PumpObj.IconRotation)(.CurrentConfig).GetInterpolatedValue(CSng(FlowValue), 1, True, False, 0)
+                    HeadValue = TempPump(PumpObj.IconRotation).RawDataSet(.CurrentConfig).GetInterpolatedValue(CSng(FlowValue), 1, True, False, 0)
             End Select
             If .PressureType = PressureTypeEnum.PressureTypeDirect Then
                 ' A curve given as direct pressure is turned into feet so all pumps compare on
@@ -478,7 +478,7 @@ Partial Friend Class PumpSuggestForm
         With PumpObj.JPump
             ' Returns 0 when the current configuration has no NPSH data, the same as a zero NPSH
             ' reading.
-            If NPSHDataExists(.PumpConfig(.CurrentConfig), TempPump(PumpObj.IconRotation)(.CurrentConfig)) Then
+            If NPSHDataExists(.PumpConfig(.CurrentConfig), TempPump(PumpObj.IconRotation).RawDataSet(.CurrentConfig)) Then
                 If .FlowType = PumpFlowTypeEnum.PumpFlowTypeMass Then
                     FlowValue = OperatingFlowCFS * OperatingDensity * _
                                   GetConversionFactor(unitFamilyMASSFLOW, "lbm/sec", .FlowUnits)
@@ -491,7 +491,7 @@ Partial Friend Class PumpSuggestForm
                         NPSHValue = .CalcNPSHR(.CurrentConfig, FlowValue, OperatingDensity, 1.0F)
                     Case PumpCurveCalcTypeEnum.CurveFitInterpolated
                         ' Index 2 selects the NPSH curve here, where head uses index 1.
-                        NPSHValue = CSng(TempPump(PumpObj.IconRotation)(.CurrentConfig).GetInterpolatedValue(CSng(FlowValue), 2, True, False, 0))
+                        NPSHValue = CSng(TempPump(PumpObj.IconRotation).RawDataSet(.CurrentConfig).GetInterpolatedValue(CSng(FlowValue), 2, True, False, 0))
                 End Select
                 If .PressureType = PressureTypeEnum.PressureTypeDirect Then
                     NPSHValue = NPSHValue * GetConversionFactor(unitFamilyPSIDIRECT, .PressureUnits, "feet")
@@ -511,7 +511,7 @@ Partial Friend Class PumpSuggestForm
         With PumpObj.JPump
             ' Returns 0 when there is no efficiency data or the curve fit type is neither of the
             ' two handled.
-            If EffDataExists(.PumpConfig(.CurrentConfig), TempPump(PumpObj.IconRotation)(.CurrentConfig)) Then
+            If EffDataExists(.PumpConfig(.CurrentConfig), TempPump(PumpObj.IconRotation).RawDataSet(.CurrentConfig)) Then
                 Select Case .PumpConfig(.CurrentConfig).EffCurveFitType
                     Case PumpCurveCalcTypeEnum.CurveFitTypeParabolicPlusDirectHead
                         ' UpdateBEP must run before BEP_Flow is read, or BEP_Flow holds whatever
@@ -528,7 +528,7 @@ Partial Friend Class PumpSuggestForm
                     Case PumpCurveCalcTypeEnum.CurveFitInterpolated
                         ' For interpolated curves the BEP flow is the flow at the maximum of the
                         ' efficiency data, still in pump units until converted below.
-                        EffValue = CSng(TempPump(PumpObj.IconRotation)(.CurrentConfig).GetIndependentAtMaxValue(SpecialOutEnum.SpecialOutBEP))
+                        EffValue = CSng(TempPump(PumpObj.IconRotation).RawDataSet(.CurrentConfig).GetIndependentAtMaxValue(SpecialOutEnum.SpecialOutBEP))
                         If .FlowType = PumpFlowTypeEnum.PumpFlowTypeMass Then
                             EffValue = EffValue / OperatingDensity * GetConversionFactor(unitFamilyMASSFLOW, .FlowUnits, "lbm/sec")
                         Else
@@ -560,7 +560,7 @@ Partial Friend Class PumpSuggestForm
                 Case PumpCurveCalcTypeEnum.CurveFitTypeParabolicPlusDirectHead
                     HeadValue = .CalcPressureRise(.CurrentConfig, FlowValue, OperatingDensity, 1.0F)
                 Case PumpCurveCalcTypeEnum.CurveFitInterpolated
-                    HeadValue = TempPump(LocalJctObj.IconRotation)(.CurrentConfig).GetInterpolatedValue(CSng(FlowValue), 1, True, False, 0)
+                    HeadValue = TempPump(LocalJctObj.IconRotation).RawDataSet(.CurrentConfig).GetInterpolatedValue(CSng(FlowValue), 1, True, False, 0)
             End Select
             'just store as psid
             HeadValue = ConvertPressure(CSng(HeadValue), .PressureUnits, "psid", -1.0F)

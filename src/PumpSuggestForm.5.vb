@@ -116,19 +116,19 @@ Partial Friend Class PumpSuggestForm
 		' already parsed.
 		ReDim Preserve TempPump(NumTempPumps)
 		TempPump(NumTempPumps) = New CustomJct
-		TempPump(NumTempPumps).JctType = PUMP
+		TempPump(NumTempPumps).JctType = JunctionTypeEnum.PUMP
 		TempPump(NumTempPumps).InitializeJctType()
 		
 		TempPump(NumTempPumps).InitializeRawDataSet()
         ' The Y groups are 1 = head, 2 = NPSH and 3 = efficiency, matching the YUnits set below.
-        TempPump(NumTempPumps).RawData(1).ResetNumYGroups(3)
+        TempPump(NumTempPumps).RawDataSet(1).ResetNumYGroups(3)
 		' The RefKey includes the running pump count, so each catalog pump added in this form gets
 		' a different key.
-		TempPump(NumTempPumps).RawData(1).RefKey = "IQ" & ToSTR(NumTempPumps)
+		TempPump(NumTempPumps).RawDataSet(1).RefKey = "IQ" & ToSTR(NumTempPumps)
 
         TempPump(NumTempPumps).CustomName = PumpModel
 
-        With TempPump(NumTempPumps).RawData(1)
+        With TempPump(NumTempPumps).RawDataSet(1)
 			' All three Y groups are filled using the head curve's point count.
 			For i = 0 To NumHeadCurveFitConsts - 1
 				
@@ -150,7 +150,7 @@ Partial Friend Class PumpSuggestForm
             .ClearConfigs()
 
             .AddPumpConfig()
-            .CurrentConfig() = 1
+            .CurrentConfig = 1
 
             .PressureType = PumpCurveType.HeadCapacity
             .FlowType = PumpCapacityType.VolumeFlow
@@ -174,7 +174,7 @@ Partial Friend Class PumpSuggestForm
                     .NumEffCurveFitConsts = 5
                     For i = 0 To 4
                         .CurveFitConstant(i) = CSng(TempHeadCurveFitConst(i))
-                        .NPSHCurveFitConstants(i) = CSng(TempNPSHCurveFitConst(i))
+                        .NPSHCurveFitConstant(i) = CSng(TempNPSHCurveFitConst(i))
                         .EffCurveFitConstant(i) = CSng(TempEffCurveFitConst(i))
                     Next 
                 Else
@@ -193,7 +193,7 @@ Partial Friend Class PumpSuggestForm
                 .ImpellerDiaUnits = ComponentData.ParameterData.PreferredUnits(MapParamEnum.AxialLength)
                 ' This is taken after the flows were converted, so the graph limit is in the
                 ' preferred flow units.
-                .MaxGraphX = TempPump(NumTempPumps).RawData(1).GetMaxXValue()
+                .MaxGraphX = TempPump(NumTempPumps).RawDataSet(1).GetMaxXValue()
 
             End With
 

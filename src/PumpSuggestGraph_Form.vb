@@ -107,7 +107,7 @@ End Sub
             ' RawDataObj is only filled when some fit type is 2, which is also the only case in
             ' which the raw data branches read it.
             RawDataObj = New RawDataSet
-            RawDataObj = LocalCustomJctObj(LocalPump.CurrentConfig)
+            RawDataObj = LocalCustomJctObj.RawDataSet(LocalPump.CurrentConfig)
         End If
 
 	End Sub

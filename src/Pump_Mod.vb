@@ -39,4 +39,22 @@ Friend Module Pump_Mod
         Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateNotControlled
     End Function
 
+    ''' <summary>
+    ''' Name of a pump transient model (PumpTransientModelEnum), as listed in the pump form and in
+    ''' messages. A number outside the list gives "".
+    ''' </summary>
+    Friend Function GetPumpModelText(ByVal TransientModel As Integer) As String
+        Select Case TransientModel
+            Case PumpTransientModelEnum.PumpTransientModelNone : Return "None"
+            Case PumpTransientModelEnum.PumpTransientModelNoInertia : Return "No Inertia (Speed vs. Time)"
+            Case PumpTransientModelEnum.PumpTransientModelTripInertiaNoBackflow : Return "Trip With Inertia, No Backflow"
+            Case PumpTransientModelEnum.PumpTransientModelTripInertiaFourQuad : Return "Trip With Inertia, Four Quadrant"
+            Case PumpTransientModelEnum.PumpTransientModelStartFourQuadKnownSpeed : Return "Startup, Four Quadrant, Known Speed"
+            Case PumpTransientModelEnum.PumpTransientModelStartInertiaNoBackflow : Return "Startup With Inertia, No Backflow"
+            Case PumpTransientModelEnum.PumpTransientModelStartFourQuadKnownTorque : Return "Startup, Four Quadrant, Known Torque"
+            Case PumpTransientModelEnum.PumpTransientModelFourQuadNoTransient : Return "Four Quadrant, No Transient"
+        End Select
+        Return ""
+    End Function
+
 End Module

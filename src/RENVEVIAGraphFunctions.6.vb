@@ -94,16 +94,16 @@ Partial Module AFTGraphFunctions
             Dim PressureUnitsFactor As Single = ConvertPressure(1, "", Instruction.PressureUnits)
             Dim OutputArray() As Double = New Double(MaxJctIndex) {}
             Select Case Instruction.FlowType
-                Case FlowTypeEnum.TYPE_VOLFLOW : GetJctOutputVars(OutputArray, JctOutput.Flow, Instruction.FlowUnits, , True, , , 3)
-                Case FlowTypeEnum.TYPE_MASSFLOW : GetJctOutputVars(OutputArray, JctOutput.Flow_M, Instruction.FlowUnits, , True, , , 3)
+                Case FlowTypeEnum.TYPE_VOLFLOW : GetJctOutputVars(OutputArray, JctOutput.Flow, Instruction.FlowUnits, 0, True, , , 3)
+                Case FlowTypeEnum.TYPE_MASSFLOW : GetJctOutputVars(OutputArray, JctOutput.Flow_M, Instruction.FlowUnits, 0, True, , , 3)
             End Select
             ' The operating-point flow is read before the pump is changed; OutputArray is then
             ' reused for pressure.
             Dim UserSpecifiedFlowRate As Double = OutputArray(PumpJctIndex)
 
             Select Case Instruction.PressureType
-                Case PressureTypeEnum.TYPE_HGL : GetJctOutputVars(OutputArray, JctOutput.Gradeline, Instruction.PressureUnits, , True, , , 3)
-                Case PressureTypeEnum.TYPE_PRESSURE : GetJctOutputVars(OutputArray, JctOutput.Pressure, Instruction.PressureUnits, , True, , , 3)
+                Case PressureTypeEnum.TYPE_HGL : GetJctOutputVars(OutputArray, JctOutput.Gradeline, Instruction.PressureUnits, 0, True, , , 3)
+                Case PressureTypeEnum.TYPE_PRESSURE : GetJctOutputVars(OutputArray, JctOutput.Pressure, Instruction.PressureUnits, 0, True, , , 3)
             End Select
 
             Const PumpOutputIsNegativeOfPump = -1
@@ -244,20 +244,20 @@ Partial Module AFTGraphFunctions
                     If EnableBrownGarnerelFeatures And PumpdH Then
                         ' These grades are read without the plot's units; the explanation text
                         ' labels them in feet.
-                        GetJctOutputVars(OutputArray, JctOutput.Gradeline, , , False, , , 3)
+                        GetJctOutputVars(OutputArray, JctOutput.Gradeline, "", 0, False, , , 3)
                         With PumpStationInfo
                             .FlowPoint(ComputeLoop) = JctObj(PumpJctIndex).JPump.DesignFlowHead * JctObj(PumpJctIndex).JPump.NumberParallelPumps
                             .SystemdH(ComputeLoop) = PumpOutputIsNegativeOfPump * OutputArray(PumpJctIndex)
                             ' When the station inlet is the pump itself, its outlet grade is used;
                             ' otherwise the inlet grade is used.
                             If .InletJctIndex = PumpJctIndex Then
-                                GetJctOutputVars(OutputArray, JctOutput.GradeOut, , .InletJctIndex, False, , , 3)
+                                GetJctOutputVars(OutputArray, JctOutput.GradeOut, "", .InletJctIndex, False, , , 3)
                             Else
-                                GetJctOutputVars(OutputArray, JctOutput.GradeIn, , .InletJctIndex, False, , , 3)
+                                GetJctOutputVars(OutputArray, JctOutput.GradeIn, "", .InletJctIndex, False, , , 3)
                             End If
 
                             Dim InletJctPressure As Double = OutputArray(.InletJctIndex)
-                            GetJctOutputVars(OutputArray, JctOutput.GradeOut, , .OutletJctIndex, False, , , 3)
+                            GetJctOutputVars(OutputArray, JctOutput.GradeOut, "", .OutletJctIndex, False, , , 3)
 
                             .dEGL(ComputeLoop) = CSng(OutputArray(.OutletJctIndex) - InletJctPressure)
                             ' Piping loss is the system rise less the grade change across the

@@ -306,10 +306,10 @@ Partial Module SOLVMOD2
                                 CalcProp_Known_Ho_Po(Pipe, mdot1, Po2, To2, Ho2, S2, J1, MoDum, ZoDum, GAMDUM)
                                 J1 = TemperatureLimit(J1)
                                 TStag2 = J1
-                                ' With US units the convergence measure is relative to the new
-                                ' temperature, guarded against zero. With other unit systems it is
-                                ' the absolute change in degrees.
-                                If SolutionData.TemperatureEnthalpyType = UnitType.US_UNIT Then
+                                ' With tolerance type 1 (relative) the convergence measure is relative
+                                ' to the new temperature, guarded against zero. With the other types it
+                                ' is the absolute change in degrees.
+                                If SolutionData.TemperatureEnthalpyType = 1 Then
                                     If TStag2 <> 0.0# Then
                                         S1 = Math.Abs((TStag2 - To_Prev) / TStag2)
                                     Else

@@ -448,7 +448,7 @@ DefaultHandler:
 	
 	''' <summary>
 	''' Only the presence of the first project fluid is checked; the text itself comes from
-	''' StateModel. Errors here go to ErrHandler, not to Outputlog.
+	''' StateModel. Errors here go to HandleError.
 	''' </summary>
 	Friend ReadOnly Property ScenarioEqnOfState() As String
 		Get
@@ -462,7 +462,7 @@ DefaultHandler:
 			End With
 			Exit Property
 DefaultHandler:
-			ErrHandler.HandleError()
+			HandleError("get_ScenarioEqnOfState", "clsScenario", Err.Description, Err.Number)
 		End Get
 	End Property
 #End Region

@@ -5,7 +5,8 @@
 Partial Class SelectSpecial_Form
     ''' <summary>Used in GraphData_Form.6.vb.</summary>
     Public Enum AllowObjType
-        AllowOnlyJunctions
-        AllowOnlyPipes
+        ' Numbers are the AllowOnlyObjType codes: 1 junctions only, 2 pipes only.
+        AllowOnlyJunctions = 1
+        AllowOnlyPipes = 2
     End Enum
 End Class

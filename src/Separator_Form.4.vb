@@ -172,7 +172,7 @@ Partial Class Separator_Form
 
     Private Sub GRD_Species_Draw(ByVal sender As C1.Win.C1FlexGrid.C1FlexGrid, ByVal E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_Species.OwnerDrawCell
         'Issue 1006
-        Dim ErrorSize As New Size(CommonNumbers.C16, CommonNumbers.C16)
+        Dim ErrorSize As New Size(16, 16)
         Dim XPos, YPos As Integer
         Dim ErrorRectangle As Rectangle
         Dim GrdString As String
@@ -190,7 +190,7 @@ Partial Class Separator_Form
         GrdString = sender.GetData(E.Row, E.Col)
 
         'Draw Cell
-        If E.Col <> 3 OrElse E.Row < CommonNumbers.C1 Then Exit Sub
+        If E.Col <> 3 OrElse E.Row < 1 Then Exit Sub
 
         If String.IsNullOrEmpty(GrdString) = False Then
             ' A non-numeric flowrate gets the icon at the right side. DrawCell runs first so the
@@ -231,8 +231,8 @@ Partial Class Separator_Form
         Dim ControlLoc As Point = Cursor.Position
 
         ' The tooltip is placed 10 px right of and 30 px above the cursor.
-        ControlLoc.X = ControlLoc.X + CommonNumbers.C10
-        ControlLoc.Y = ControlLoc.Y - CommonNumbers.C30
+        ControlLoc.X = ControlLoc.X + 10
+        ControlLoc.Y = ControlLoc.Y - 30
 
         Dim TipEvent As New ToolTipControllerShowEventArgs()
 
@@ -252,7 +252,7 @@ Partial Class Separator_Form
 
         ' These are the same column 3 and data row conditions as the owner draw, so each tooltip
         ' matches a cell that shows the icon.
-        If E.Col <> 3 OrElse E.Row < CommonNumbers.C1 Then Exit Sub
+        If E.Col <> 3 OrElse E.Row < 1 Then Exit Sub
 
         If String.IsNullOrEmpty(Temp) = False Then
             If Double.TryParse(Temp, 0) = False Then
@@ -283,7 +283,7 @@ Partial Class Separator_Form
         Dim FlowRateStr As String
 
         ' Row 0 is the header row, so data rows start at 1.
-        For RowIndx = CommonNumbers.C1 To GRD_Species.Rows - CommonNumbers.C1
+        For RowIndx = 1 To GRD_Species.Rows - 1
             ' Column 0 holds the row's check box. Column 3 holds the flowrate text.
             CellIsChecked = GRD_Species.GetCellCheck(RowIndx, 0)
             FlowRateStr = GRD_Species.GetData(RowIndx, 3)

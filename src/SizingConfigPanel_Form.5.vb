@@ -437,6 +437,27 @@ Partial Class SizingConfigPanel_Form
     End Sub
 
     ''' <summary>
+    ''' Splits the height left after 20 pixels per group caption and a 10 pixel margin evenly over
+    ''' the expanded, visible status groups. Skipped while all groups are expanded or contracted.
+    ''' </summary>
+    Private Sub SetStatusGroupHeights()
+        If ContractingOrExpandingAll Then Exit Sub
+        Dim numGroups As Integer = 0
+        For Each group As DevExpress.XtraNavBar.NavBarGroup In NVB_Status.Groups
+            If group.Expanded And group.Visible Then numGroups += 1
+        Next
+        If numGroups = 0 Then Exit Sub
+        Dim AvailableHeight As Integer = CInt((NVB_Status.Height - 20 * NVB_Status.Groups.Count - 10) / numGroups)
+        SuppressNavGroupResize = True
+        NVB_Status.BeginUpdate()
+        For Each group As DevExpress.XtraNavBar.NavBarGroup In NVB_Status.Groups
+            If group.Expanded And group.Visible Then group.GroupClientHeight = AvailableHeight
+        Next
+        NVB_Status.EndUpdate()
+        SuppressNavGroupResize = False
+    End Sub
+
+    ''' <summary>
     ''' The arrows shown on a narrow panel step to the previous or next available sizing step.
     ''' </summary>
     Private Sub BTN_ButtonPanelLeft_Click(sender As Object, e As EventArgs) Handles BTN_ButtonPanelLeft.Click

@@ -851,6 +851,26 @@ RETRY:
     End Sub
 
     ''' <summary>
+    ''' True when any data row of the grid is selected.
+    ''' </summary>
+    Private Function RowsAreSelected() As Boolean
+        For i As Integer = 1 To GRD_SizeCostAssignments.Rows - 1
+            If GRD_SizeCostAssignments.IsSelected(i) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Shows the lock icon at the stored mouse position in the grid (it is a child of
+    ''' GRD_SizeCostAssignments) until TIM_ShowLock_Tick hides it.
+    ''' </summary>
+    Private Sub ShowLockNearMouse()
+        PIC_LockMouseIcon.Location = New Point(MouseX, MouseY)
+        PIC_LockMouseIcon.Visible = True
+        TIM_ShowLock.Start()
+    End Sub
+
+    ''' <summary>
     ''' The lock shown near the mouse on a locked panel goes away at the first tick.
     ''' </summary>
     Private Sub TIM_ShowLock_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TIM_ShowLock.Tick

@@ -126,7 +126,7 @@ Partial Friend Class SizingCostDatabase_UC
                     LoadAssignGridCDBCheckBoxesByRow(pumps(m), m + 1, True, False)
                 Next
             Case dbObjectTypeEnum.dbCVs
-                Call FillJctArray(ObjSelectEnum.ObjSelectAll, pumps, numPumps, True, -1, jcttyp_CV)
+                Call FillJctArray(ObjSelectEnum.ObjSelectAll, pumps, numPumps, True, -1, JunctionTypeEnum.CONTROL_VALVE)
                 For m As Integer = 1 To numPumps
                     If JctObj(pumps(m)).JctOptimizationLevel = 0 Then Continue For
                     LoadAssignGridCDBCheckBoxesByRow(pumps(m), m + 1, True, False)
@@ -144,7 +144,7 @@ Partial Friend Class SizingCostDatabase_UC
                     End If
 
                     Select Case JctObj(pumps(m)).JctType
-                        Case JunctionTypeEnum.SCREEN_LOSS, jcttyp_CV, JunctionTypeEnum.PUMP, JunctionTypeEnum.ORIFICE
+                        Case JunctionTypeEnum.SCREEN_LOSS, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.PUMP, JunctionTypeEnum.ORIFICE
                             offset += 1
                             Continue For
                         Case Else

@@ -8,6 +8,17 @@ Imports DevExpress.XtraSpreadsheet.Model
 
 Partial Friend Class SizingSummary_Form
     Inherits System.Windows.Forms.Form
+    ' Database categories as stored in DatabaseObject.DBCategory; the numbers follow the tests in
+    ' CostSummary_Form (2, 3 item tables, 4 base cost table, 5 linked without per-item entries).
+    Private Enum DatabaseCategoryEnum
+        CostDBCtgryJctCostByItemTable = 2
+        CostDBCtgryJctCostByItemGrid = 3
+        CostDBCtgryJctCostByGlobalTable = 4
+        CostDBCtgryJctRules = 5
+        CostDBCtgryPipeCostByItemTable = 2
+        CostDBCtgryPipeCostByItemGrid = 3
+        CostDBCtgryPipeCostByGlobalTable = 4
+    End Enum
 
 #Region " Variables "
 
@@ -161,7 +172,7 @@ Partial Friend Class SizingSummary_Form
                         With JctObj(JctIndx)
                             ' Only junctions whose optimisation level reaches the property level
                             ' are considered; all others are skipped in every category.
-                            If .JctOptimizationLevel >= ConstantsDeclarations.JctOptimizeProperty Then
+                            If .JctOptimizationLevel >= 2 Then
                                 'look for cost data linking
                                 If .IsCostDBUsed(DBName) Then
                                     ' The lookup key is the junction type text and custom name,
@@ -175,7 +186,7 @@ Partial Friend Class SizingSummary_Form
                                     ' appends its current configuration text after a space, so a
                                     ' pump costed per configuration is still found.
                                     If .JctType = JunctionTypeEnum.PUMP Then
-                                        If .JPump.NumConfigs > 1 And .JPump.PumpType = ConstantsDeclarations.PumpEnum.pumpTypeFP Then
+                                        If .JPump.NumConfigs > 1 And .JPump.PumpType = 0 Then
                                             KeyString &= " " & CommonStrings.BuildPumpConfigReferToText(.JPump.PumpConfig(.JPump.CurrentConfig))
                                             If ComponentData.JctCostDatabase.DoesCostForObjectExist(KeyString, ComponentData.DatabaseObj(DBIndex).Description, ComponentData.objtypesEnum.objtypeBoth) Then
                                                 Return True
@@ -193,7 +204,7 @@ Partial Friend Class SizingSummary_Form
                     For j As Integer = 1 To MaxJctIndex
                         JctIndx = JctIndexes(j)
                         With JctObj(JctIndx)
-                            If .JctOptimizationLevel >= ConstantsDeclarations.JctOptimizeProperty Then
+                            If .JctOptimizationLevel >= 2 Then
                                 'look for cost data linking
                                 If .IsCostDBUsed(DBName, True) Then
                                     CheckJctCostsDBLinks = True
@@ -207,7 +218,7 @@ Partial Friend Class SizingSummary_Form
                     For j As Integer = 1 To MaxJctIndex
                         JctIndx = JctIndexes(j)
                         With JctObj(JctIndx)
-                            If .JctOptimizationLevel >= ConstantsDeclarations.JctOptimizeProperty Then
+                            If .JctOptimizationLevel >= 2 Then
                                 'look for cost data linking
                                 If .IsCostDBUsed(DBName, False) Then
                                     With ComponentData.JctCostDatabase
@@ -265,7 +276,7 @@ Partial Friend Class SizingSummary_Form
                     For j As Integer = 1 To MaxJctIndex
                         JctIndx = JctIndexes(j)
                         With JctObj(JctIndx)
-                            If .JctOptimizationLevel >= ConstantsDeclarations.JctOptimizeProperty Then
+                            If .JctOptimizationLevel >= 2 Then
                                 'look for cost data linking
                                 If .IsCostDBUsed(DBName) Then
                                     Key = SectionKey & "-j" & CommonStrings.ToSTR(JctIndx)
@@ -276,7 +287,7 @@ Partial Friend Class SizingSummary_Form
                                         TwoTreeNode = True
                                     Else
                                         If .JctType = JunctionTypeEnum.PUMP Then
-                                            If .JPump.NumConfigs > 1 And .JPump.PumpType = ConstantsDeclarations.PumpEnum.pumpTypeFP Then
+                                            If .JPump.NumConfigs > 1 And .JPump.PumpType = 0 Then
                                                 ' The junction key is extended in place, so the
                                                 ' configuration lookup is tried only after the plain
                                                 ' "type, name" key has missed.
@@ -313,7 +324,7 @@ Partial Friend Class SizingSummary_Form
                     For j As Integer = 1 To MaxJctIndex
                         JctIndx = JctIndexes(j)
                         With JctObj(JctIndx)
-                            If .JctOptimizationLevel >= ConstantsDeclarations.JctOptimizeProperty Then
+                            If .JctOptimizationLevel >= 2 Then
                                 'look for cost data linking
                                 If .IsCostDBUsed(DBName, True) Then
                                     Key = SectionKey & "-j" & CommonStrings.ToSTR(JctIndx)
@@ -335,7 +346,7 @@ Partial Friend Class SizingSummary_Form
                     For j As Integer = 1 To MaxJctIndex
                         JctIndx = JctIndexes(j)
                         With JctObj(JctIndx)
-                            If .JctOptimizationLevel >= ConstantsDeclarations.JctOptimizeProperty Then
+                            If .JctOptimizationLevel >= 2 Then
                                 'look for cost data linking
                                 If .IsCostDBUsed(DBName, False) Then
                                     With ComponentData.JctCostDatabase
@@ -427,7 +438,7 @@ Partial Friend Class SizingSummary_Form
                                                     If PipeObj(PipeIndx).AddLossObj(u) <> 0 Then
                                                         AddLossID = PipeObj(PipeIndx).AddLossObj.LossID(u)
                                                         AddLossIndex = PipeObj(PipeIndx).AddLossObj.LossIndex(u)
-                                                        AddLossName = ComponentData.AddLossMgr.AddLossItem(AddLossIndex).GetDisplayName(AddLossOptionEnum.addlossAbrevBkInfo, False)
+                                                        AddLossName = ComponentData.AddLossMgr.AddLossItem(AddLossIndex).GetDisplayName(2, False)
                                                         AddLossKey = Key & "-ali" & CommonStrings.ToSTR(AddLossID)
                                                         'see if element data-based cost data for this item
                                                         If ComponentData.AddLossCostDatabase.DoesCostForObjectExist(CommonStrings.ToSTR(AddLossID), ComponentData.DatabaseObj(DBIndex).Description, ComponentData.objtypesEnum.objtypeBoth) Then
@@ -462,7 +473,7 @@ Partial Friend Class SizingSummary_Form
                                                 If PipeObj(PipeIndx).AddLossObj(u) <> 0 Then
                                                     AddLossID = PipeObj(PipeIndx).AddLossObj.LossID(u)
                                                     AddLossIndex = PipeObj(PipeIndx).AddLossObj.LossIndex(u)
-                                                    AddLossName = ComponentData.AddLossMgr.AddLossItem(AddLossIndex).GetDisplayName(AddLossOptionEnum.addlossAbrevBkInfo, False)
+                                                    AddLossName = ComponentData.AddLossMgr.AddLossItem(AddLossIndex).GetDisplayName(2, False)
                                                     AddLossKey = Key & "-ali" & CommonStrings.ToSTR(AddLossID)
                                                     'see if element data-based cost data for this item
                                                     If ComponentData.AddLossCostDatabase.DoesCostForObjectExist(CommonStrings.ToSTR(AddLossID), ComponentData.DatabaseObj(DBIndex).Description, ComponentData.objtypesEnum.objtypeBoth) Then

@@ -513,7 +513,7 @@ Partial Module SolveMod
             pOrJ = PipeOutputParams.dPFrict
             GetDPUnits = GetOutputUnitsForType(objType, pOrJ)
         Else
-            GetDPUnits = ParameterData.PreferredUnits(ParameterData.ConvType.Pressure)
+            GetDPUnits = ParameterData.PreferredUnits(UnitFamilyEnum.PressureUnitType)
         End If
 
     End Function

@@ -956,7 +956,7 @@ Partial Module SolveMod
                     If JctIndex > 0 Then
                         ' Cost is reported only for junctions optimized at Analysis level or
                         ' above. All others get flag 3.
-                        If JctObj(JctIndex).JctOptimizationLevel >= Analysis Then
+                        If JctObj(JctIndex).JctOptimizationLevel >= optlevelEnum.optlevelCostReportOnly Then
                             TempArray(x) = ConvertFactor * JctObj(JctIndex).CostTypeAmount(0)
                         Else
                             TempArray(x) = GetSpecialOutputFlags(3, False)

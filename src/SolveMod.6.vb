@@ -383,7 +383,7 @@ Partial Module SolveMod
 				NumRows = NumRows + 1
 				DataCol(NumRows) = PipeObj(PipeIndex).Number
 				PipeName(NumRows) = Format(DataCol(NumRows), "###0")
-				If PipeObj(PipeIndex).SpecialConditionSolver = Pipe.SCSNumber Then PipeName(NumRows) = ComponentData.WorkspacePref.ClosedJctSymbol.ToString().Trim() + PipeName(NumRows)
+				If PipeObj(PipeIndex).SpecialConditionSolver = 1 Then PipeName(NumRows) = ComponentData.WorkspacePref.ClosedJctSymbol.ToString().Trim() + PipeName(NumRows)
 			Else
 				NumExcludedRows = NumExcludedRows + 1
 				' This holds pipe indexes, not grid rows, because Value below is indexed by pipe.

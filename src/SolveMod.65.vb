@@ -25,6 +25,8 @@ Partial Module SolveMod
         Dim Grashof_Ext_Inlet, Grashof_Ext_Outlet, GrashofFreeDiam, Rayleigh As Single
         Dim Qforced, Qfree As Single
         Dim HMAmb As Single
+        Dim Tamb, TAVG As Double
+        Dim TIL, TILAmb, HM, RAMB, GAMA, VEL_Amb, PipeInsideAreaAmb As Single
         Dim ReynoldsConvection_Ext_Inlet, ReynoldsConvection_Ext_Outlet As Single
 
         Dim Z, ZS, ZH As Integer
@@ -124,7 +126,7 @@ Partial Module SolveMod
                 Tamb = PipeObj(p).AmbientTemperatureDegR
 
                 If PipeObj(p).HTResistance(HeatTransferResistance.AMBIENT_FILM).Applied Then
-                    Select Case CInt(PipeObj(p).HTResistance(Constants.HeatTransferResistance.AMBIENT_FILM).ConvectionCoeff)
+                    Select Case CInt(PipeObj(p).HTResistance(HeatTransferResistance.AMBIENT_FILM).ConvectionCoeff)
                         Case pipeExtConvectionEnum.ForcedConvection
                             'CALL CALCO BEGINS HERE - for the AMBIENT situation
                             'Prepare for starting CALCO

@@ -101,18 +101,18 @@ Partial Module SolveMod
 					xtraTabPageSummary = xtraTabPage
 					xtraTabPageSummary.Name = "Tank_Summary"
 					xtraTabPageSummary.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupTANK_INFO, "Tank Summary", "", "", "", "", "", "")
-					xtraTabPageSummary.Tag = FORMOutput.GridTagSummary(columns.TANK_INFO)
-					xtraTabPageSummary.Controls.Add(FORMOutput.GRDLST_Summary(columns.TANK_INFO))
+					xtraTabPageSummary.Tag = FORMOutput.GridTagSummary(Output_Form.summarygridEnum.summarygridTank)
+					xtraTabPageSummary.Controls.Add(FORMOutput.GRDLST_Summary(Output_Form.summarygridEnum.summarygridTank))
 					xtraTabPageSummary = Nothing
 					.TabPages.Add(xtraTabPage)
 				End With
 			End If
 			
-			With FORMOutput.GRDLST_Summary(columns.TANK_INFO)
+			With FORMOutput.GRDLST_Summary(Output_Form.summarygridEnum.summarygridTank)
 				If SetupOutput Then
 					.Visible = False
 					.Clear()
-					.Tag = FORMOutput.GridTagSummary(columns.TANK_INFO)
+					.Tag = FORMOutput.GridTagSummary(Output_Form.summarygridEnum.summarygridTank)
 					.Dock = DockStyle.Fill
 					.InitDradaVan(FORMOutput.Name, True)
 					
@@ -144,9 +144,9 @@ Partial Module SolveMod
 				For C = 1 To NumItems
 					If DataCombined Then
 						ScenarioColor = MSOutputScenarioColor(MSTankSumOutput.MSOutScenIndex(C))
-						CommonControls.SetGridCellColor(FORMOutput.GRDLST_Summary(columns.TANK_INFO), ScenarioColor, C, 1, C, N)
+						CommonControls.SetGridCellColor(FORMOutput.GRDLST_Summary(Output_Form.summarygridEnum.summarygridTank), ScenarioColor, C, 1, C, N)
 					Else
-						CommonControls.SetGridCellColor(FORMOutput.GRDLST_Summary(columns.TANK_INFO), Color.White, C, 1, C, N)
+						CommonControls.SetGridCellColor(FORMOutput.GRDLST_Summary(Output_Form.summarygridEnum.summarygridTank), Color.White, C, 1, C, N)
 					End If
 					If DataCombined Then
 						' A group starts where RowData differs from the row above and gets the
@@ -196,9 +196,9 @@ Partial Module SolveMod
 					.AutoSizeCol(J)
 					
 					If Not ComponentData.TankSumOutputParams(PID(J)).TextOnlyOutput Then
-						CommonControls.SetGridColAlignment(FORMOutput.GRDLST_Summary(columns.TANK_INFO), C1.Win.C1FlexGrid.TextAlignEnum.RightBottom, J, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterTop)
+						CommonControls.SetGridColAlignment(FORMOutput.GRDLST_Summary(Output_Form.summarygridEnum.summarygridTank), C1.Win.C1FlexGrid.TextAlignEnum.RightBottom, J, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterTop)
 					Else
-						CommonControls.SetGridColAlignment(FORMOutput.GRDLST_Summary(columns.TANK_INFO), C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, J, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterTop)
+						CommonControls.SetGridColAlignment(FORMOutput.GRDLST_Summary(Output_Form.summarygridEnum.summarygridTank), C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, J, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterTop)
 					End If
 					With ComponentData.TankSumOutputParams(PID(J))
 						' A negative UnitType has no unit index, so ColData is set to -1.
@@ -212,9 +212,9 @@ Partial Module SolveMod
 				Next J
 				If SetupOutput Then
 					If DataCombined Then
-						CommonControls.SetGridColAlignment(FORMOutput.GRDLST_Summary(columns.TANK_INFO), C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, 0, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter)
+						CommonControls.SetGridColAlignment(FORMOutput.GRDLST_Summary(Output_Form.summarygridEnum.summarygridTank), C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, 0, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter)
 					Else
-						CommonControls.SetGridColAlignment(FORMOutput.GRDLST_Summary(columns.TANK_INFO), C1.Win.C1FlexGrid.TextAlignEnum.CenterBottom, 0, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter)
+						CommonControls.SetGridColAlignment(FORMOutput.GRDLST_Summary(Output_Form.summarygridEnum.summarygridTank), C1.Win.C1FlexGrid.TextAlignEnum.CenterBottom, 0, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter)
 					End If
 				End If
 				.col = 0

@@ -28,7 +28,7 @@ Partial Module SolveMod
             ' A junction with a fixed-flow system curve already has its flow set, so it never
             ' needs a topping pressure.
             If JctObj(j).SystemCurveIsFixedFlow Then Continue For
-            If JctObj(j).JctType = ComponentData.Jct.JctTypeEnum.jtypPressureJct Then
+            If JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
                 SetTopping = True
             ElseIf JctObj(j).JctType = ComponentData.Jct.JctTypeEnum.jtypRefElevPresJct Then
                 SetTopping = True

@@ -56,13 +56,13 @@ Partial Friend Class Tank
             NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Fluid", UnitsString, 0, 110, "", False, "")
         End If
         If UnitsExist(SurfacePressureUnits) Then
-            NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Pressure", ToSTR(SurfacePressure) & " " & GetCustomDisplayUnit(UnitType.kPressure, SurfacePressureUnits), 0, 103, "", False, "")
+            NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Pressure", ToSTR(SurfacePressure) & " " & GetCustomDisplayUnit(6, SurfacePressureUnits), 0, 103, "", False, "")
         Else
             NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Pressure", UnitsString, 0, 103, "", False, "")
         End If
 
         If UnitsExist(TemperatureUnits) Then
-            NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Temperature", ToSTR(Temperature) & " " & GetCustomDisplayUnit(UnitType.kTemperature, TemperatureUnits), 0, 105, "", False, "")
+            NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Temperature", ToSTR(Temperature) & " " & GetCustomDisplayUnit(7, TemperatureUnits), 0, 105, "", False, "")
         Else
             ' With no temperature units and no heat-transfer modelling, the Temperature row is
             ' left out entirely.
@@ -76,7 +76,7 @@ Partial Friend Class Tank
         If GetAppNumber("") = 20 OrElse GetAppNumber("") = 6 AndAlso XTSEnabled Then
             If TankType = TankModelType.kTankFinite Then
                 If UnitsExist(InitialTankVolume_Units) Then
-                    NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Volume", ToSTR(InitialTankVolume) & " " & GetCustomDisplayUnit(UnitType.kTankVolume, InitialTankVolume_Units), 0, 132, "", False, "")
+                    NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Volume", ToSTR(InitialTankVolume) & " " & GetCustomDisplayUnit(2, InitialTankVolume_Units), 0, 132, "", False, "")
                 Else
                     NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Volume", UnitsString, 0, 132, "", False, "")
                 End If
@@ -91,7 +91,7 @@ Partial Friend Class Tank
                         NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Thermodynamics", "Known Heat and Volume", 0, 133, "", False, "")
                 End Select
                 If UnitsExist(FiniteTankHeat_Units) Then
-                    NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Heat Units", GetCustomDisplayUnit(UnitType.kHeat, FiniteTankHeat_Units), 0, 135, "", False, "")
+                    NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Heat Units", GetCustomDisplayUnit(25, FiniteTankHeat_Units), 0, 135, "", False, "")
                 Else
                     NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Heat Units", UnitsString, 0, 135, "", False, "")
                 End If
@@ -103,13 +103,13 @@ Partial Friend Class Tank
         ' These geometry and pressure-limit rows never appear in App 6, even with XTS on.
         If (XTSEnabled Or GetAppNumber("") = 9) And Not (GetAppNumber("") = 6) Then
             If UnitsExist(TankElevationBottomUnits) Then
-                NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Bottom Elevation", ToSTR(TankElevationBottom) & " " & GetCustomDisplayUnit(UnitType.kElevation, TankElevationBottomUnits), 0, 117, "", False, "")
+                NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Bottom Elevation", ToSTR(TankElevationBottom) & " " & GetCustomDisplayUnit(0, TankElevationBottomUnits), 0, 117, "", False, "")
             ElseIf TankType >= TankModelType.kTankPipeEnd Then
                 NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Bottom Elevation", UnitsString, 0, 117, "", False, "")
             End If
 
             If UnitsExist(TankHeightUnits) Then
-                NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Height", ToSTR(TankHeight) & " " & GetCustomDisplayUnit(UnitType.kElevation, TankHeightUnits), 0, 118, "", False, "")
+                NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Height", ToSTR(TankHeight) & " " & GetCustomDisplayUnit(0, TankHeightUnits), 0, 118, "", False, "")
             ElseIf TankType >= TankModelType.kTankPipeEnd Then
                 NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Height", UnitsString, 0, 118, "", False, "")
             End If
@@ -124,7 +124,7 @@ Partial Friend Class Tank
                 End If
             Else
                 If UnitsExist(TankAreaUnits) Then
-                    NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Area", ToSTR(TankArea) & " " & GetCustomDisplayUnit(UnitType.kArea, TankAreaUnits), 0, 119, "", False, "")
+                    NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Area", ToSTR(TankArea) & " " & GetCustomDisplayUnit(1, TankAreaUnits), 0, 119, "", False, "")
                 ElseIf TankType >= TankModelType.kTankPipeEnd Then
                     NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Tank Area", UnitsString, 0, 119, "", False, "")
                 End If
@@ -139,13 +139,13 @@ Partial Friend Class Tank
             ' Maximum Pressure is shown whenever units exist, for any tank type. The "Unspecified"
             ' placeholder is added only for a finite tank.
             If UnitsExist(PressureMaxUnits) Then
-                NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Maximum Pressure", ToSTR(PressureMax) & " " & GetCustomDisplayUnit(UnitType.kPressure, PressureMaxUnits), 0, 130, "", False, "")
+                NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Maximum Pressure", ToSTR(PressureMax) & " " & GetCustomDisplayUnit(6, PressureMaxUnits), 0, 130, "", False, "")
             ElseIf TankType = TankModelType.kTankFinite Then
                 NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Maximum Pressure", UnitsString, 0, 130, "", False, "")
             End If
 
             If UnitsExist(PressureMinUnits) Then
-                NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Minimum Pressure", ToSTR(PressureMin) & " " & GetCustomDisplayUnit(UnitType.kPressure, PressureMinUnits), 0, 131, "", False, "")
+                NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Minimum Pressure", ToSTR(PressureMin) & " " & GetCustomDisplayUnit(6, PressureMinUnits), 0, 131, "", False, "")
             ElseIf TankType = TankModelType.kTankFinite Then
                 NewGroup = CommonControls.AddCheckBoxGridRow(GEGrid, "Minimum Pressure", UnitsString, 0, 131, "", False, "")
             End If

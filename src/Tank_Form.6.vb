@@ -159,9 +159,9 @@ Partial Friend Class Tank_Form
     Private Sub GRD_Transient_DrawCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_TransientData_FirstTransient.OwnerDrawCell, GRD_TransientData_SecondTransient.OwnerDrawCell
 
         Dim content As String = CStr(sender.GetData(e.Row, e.Col))
-        ' In the first transient grid, unless the model is time-varying head, the leading rows are
+        ' In the first transient grid, unless the model is time-varying head (1, liquid elevation), the leading rows are
         ' skipped. That is two rows when the time option is checked and one otherwise.
-        If sender Is GRD_TransientData_FirstTransient AndAlso CMB_TransientModel.RENVEVIAListSelectedValue <> RENVEVIATransient.ModelEnum.Time_Varying_Head Then
+        If sender Is GRD_TransientData_FirstTransient AndAlso CMB_TransientModel.RENVEVIAListSelectedValue <> 1 Then
             If e.Row < If(OPT_StartTransient_Time.Checked, 2, 1) Then
                 Exit Sub
             End If
@@ -188,7 +188,7 @@ Partial Friend Class Tank_Form
     Private Sub GRD_Transient_EnterCell(sender As C1.Win.C1FlexGrid.C1FlexGrid, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_FirstTransient.MouseEnterCell, GRD_TransientData_SecondTransient.MouseEnterCell
         Dim content As String = CStr(sender.GetData(e.Row, e.Col))
 
-        If sender Is GRD_TransientData_FirstTransient AndAlso CMB_TransientModel.RENVEVIAListSelectedValue <> RENVEVIATransient.ModelEnum.Time_Varying_Head Then
+        If sender Is GRD_TransientData_FirstTransient AndAlso CMB_TransientModel.RENVEVIAListSelectedValue <> 1 Then
             If e.Row < If(OPT_StartTransient_Time.Checked, 2, 1) Then
                 Exit Sub
             End If

@@ -613,7 +613,7 @@ Partial Friend Class TransferEPA_Form
             Dim verts As EPANetFile.EPA_Vertex() = epa_file.GetVertices
             ' Index 0 of the vertex array is not read, and the loop begins at 1.
             For i As Integer = 1 To verts.Length - 1
-                thisPipeIndex = FindPipeIndexFromNumber(verts(i).Number, epa_file.GetPipes)
+                thisPipeIndex = EPANetFile.FindPipeIndexFromNumber(verts(i).Number, epa_file.GetPipes)
                 ' A result of 0 is treated as no matching pipe, so vertices of pipes that are
                 ' not found are dropped.
                 If thisPipeIndex <> 0 Then

@@ -85,8 +85,8 @@ Partial Friend Class TransferEPA_Form
         ' after each use.
         nextOptionPipeNumber = FindAvailPipeNum(-1) 'Some elements (Pump, TCV, PRV) are pipes in EPANET and need a number for their input option line
 
-        xMax = GetMaxX()
-        yMax = GetMaxY()
+        xMax = EPANetFile.GetMaxX()
+        yMax = EPANetFile.GetMaxY()
 
         '----Write Nodes Section----
         Dim friction As New Dictionary(Of frictionModels, Integer)

@@ -581,6 +581,7 @@ Public Enum JunctionType
     TEE_BRANCH = 7
     BOUNDARY = 1
     ASSIGNED_FLOW = 3
+    Demand = 3
     rvOrifice = 12
     rvVenturi = 13
     rvValve = 8
@@ -4389,9 +4390,10 @@ End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
 Public Enum zViscosityModel
-    viscosityNewtonian
-    viscosityNonNewtonianPowerLaw
-    viscosityNonNewtonianBingham
+    ' Numbers are the model numbers that ViscosityModel.chb stores.
+    viscosityNewtonian = 0
+    viscosityNonNewtonianPowerLaw = 3
+    viscosityNonNewtonianBingham = 4
 End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
@@ -5479,8 +5481,9 @@ End Enum
 
 ''' <summary>Used in DesignAlertMgr_Form.3.vb.</summary>
 Public Enum SelectSpecialObjType
-    selectPipeSelection
-    selectNodeSelection
+    ' Numbers are SelectSpecial_Form.AllowOnlyObjType codes: 2 pipes only, 1 junctions only.
+    selectPipeSelection = 2
+    selectNodeSelection = 1
 End Enum
 
 ''' <summary>Used in JunctionCommon.13.vb.</summary>

@@ -333,7 +333,7 @@ Friend Class UniquePipe
       DensityUnits = PipeMaterialList(MatIndex).PropertyUnits(ePROPERTY.Density)
 
       If (UnitsExist(DensityUnits)) Then
-        Density = PipeMaterialList(MatIndex).Density(0, 0) * Convert_To_lbm_ft3(DensityUnits)
+        Density = PipeMaterialList(MatIndex).CurveFitConstant(ePROPERTY.Density, 0) * Convert_To_lbm_ft3(DensityUnits)
       End If
 
     Else

@@ -97,13 +97,13 @@ Partial Friend Class Valve
                 End If
             Case 108 'BackTemperature
                 If UnitsExist(BackTemperatureUnits) Then
-                    res = ToSTR(BackTemperature) & " " & Units_Mod.GetCustomDisplayUnit(UnitFamily.TemperatureAbsolute, BackTemperatureUnits).Trim
+                    res = ToSTR(BackTemperature) & " " & Units_Mod.GetCustomDisplayUnit(7, BackTemperatureUnits).Trim
                 Else
                     res = getNATextNoInfo()
                 End If
             Case 109 'RestrictedArea
                 If UnitsExist(RestrictedAreaUnits) Then
-                    res = ToSTR(RestrictedArea) & " " & Units_Mod.GetCustomDisplayUnit(UnitFamily.Area, RestrictedAreaUnits).Trim
+                    res = ToSTR(RestrictedArea) & " " & Units_Mod.GetCustomDisplayUnit(1, RestrictedAreaUnits).Trim
                 Else
                     res = getNATextNoInfo()
                 End If
@@ -290,7 +290,7 @@ Partial Friend Class Valve
                 End If
             Case 129 'ID
                 If (LossType = 0 Or LossType = 7) And CommonStrings.UnitsExist(IDUnits) Then
-                    res = ToSTR(ID) & " " & Units_Mod.GetCustomDisplayUnit(UnitFamily.Length, IDUnits).Trim
+                    res = ToSTR(ID) & " " & Units_Mod.GetCustomDisplayUnit(10, IDUnits).Trim
                 Else
                     res = "N/A"
                 End If
@@ -327,11 +327,11 @@ Partial Friend Class Valve
                 If LossType <> 0 And LossType <> 1 And LossType <> 7 Then
                     Dim msg As String = "Flow: "
                     If FlowType = 0 Then
-                        msg = msg & "Vol. Flow Rate, " & Units_Mod.GetCustomDisplayUnit(UnitFamily.VolumetricFlow, FlowUnits).Trim
+                        msg = msg & "Vol. Flow Rate, " & Units_Mod.GetCustomDisplayUnit(4, FlowUnits).Trim
                     ElseIf FlowType = 1 Then
-                        msg = msg & "Mass Flow Rate, " & Units_Mod.GetCustomDisplayUnit(UnitFamily.MassFlow, FlowUnits).Trim
+                        msg = msg & "Mass Flow Rate, " & Units_Mod.GetCustomDisplayUnit(5, FlowUnits).Trim
                     ElseIf FlowType = 2 Then
-                        msg = msg & "Velocity, " & Units_Mod.GetCustomDisplayUnit(UnitFamily.Velocity, FlowUnits).Trim
+                        msg = msg & "Velocity, " & Units_Mod.GetCustomDisplayUnit(3, FlowUnits).Trim
                     ElseIf FlowType = 3 Then
                         msg = msg & "Reynolds No."
                     End If
@@ -340,9 +340,9 @@ Partial Friend Class Valve
                         msg = msg & "K"
                     ElseIf LossType = 3 Then
                         If PressureType = 0 Then
-                            msg = msg & "Head Loss, " & Units_Mod.GetCustomDisplayUnit(UnitFamily.GageHead, PressureUnits).Trim
+                            msg = msg & "Head Loss, " & Units_Mod.GetCustomDisplayUnit(0, PressureUnits).Trim
                         Else
-                            msg = msg & "Pressure Loss, " & Units_Mod.GetCustomDisplayUnit(UnitFamily.Pressure, PressureUnits).Trim
+                            msg = msg & "Pressure Loss, " & Units_Mod.GetCustomDisplayUnit(6, PressureUnits).Trim
                         End If
                     End If
                     res = msg
@@ -418,7 +418,7 @@ Partial Friend Class Valve
                     Case GlobalDeclarations.refdensityEnum.WaterAtSTP
                         res = "Water @STP"
                     Case GlobalDeclarations.refdensityEnum.UserSpecified
-                        res = RefDensityUserValue.ToString & " " & Units_Mod.GetCustomDisplayUnit(UnitFamily.Density, RefDensityUserUnits)
+                        res = RefDensityUserValue.ToString & " " & Units_Mod.GetCustomDisplayUnit(8, RefDensityUserUnits)
                     Case Else
                         'unexpected
                 End Select
@@ -435,9 +435,9 @@ Partial Friend Class Valve
                     ' Types 2 and 3 both report the stored area. Types 0, 1, 4 and 5 name the
                     ' reference pipe instead of a number.
                     Case 2
-                        res = ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(UnitFamily.Area, BaseAreaUnits).Trim
+                        res = ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits).Trim
                     Case 3
-                        res = ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(UnitFamily.Area, BaseAreaUnits).Trim
+                        res = ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits).Trim
                     Case 0
                         res = "Upstream Pipe"
                     Case 1
@@ -619,7 +619,7 @@ Partial Friend Class Valve
                 If FillingDrainingVentable Then
                     ' Missing units read as Undefined, while a non-ventable valve reads as N/A.
                     If CommonStrings.UnitsExist(FillingDrainingCdAreaUnits) Then
-                        res = ToSTR(FillingDrainingCdArea) & " " & Units_Mod.GetCustomDisplayUnit(UnitFamily.Area, FillingDrainingCdAreaUnits)
+                        res = ToSTR(FillingDrainingCdArea) & " " & Units_Mod.GetCustomDisplayUnit(1, FillingDrainingCdAreaUnits)
                     Else
                         res = getUndefinedText()
                     End If
@@ -629,7 +629,7 @@ Partial Friend Class Valve
             Case 144 'FillingDrainingExternalTemperature
                 If FillingDrainingVentable Then
                     If CommonStrings.UnitsExist(FillingDrainingExternalTemperatureUnits) Then
-                        res = ToSTR(FillingDrainingExternalTemperature) & " " & Units_Mod.GetCustomDisplayUnit(UnitFamily.TemperatureAbsolute, FillingDrainingExternalTemperatureUnits)
+                        res = ToSTR(FillingDrainingExternalTemperature) & " " & Units_Mod.GetCustomDisplayUnit(7, FillingDrainingExternalTemperatureUnits)
                     Else
                         res = getUndefinedText()
                     End If

@@ -1,5 +1,7 @@
 Partial Friend Class Valve
-	
+	' AbsoluteTime counts the events: 1 = one event (X1), 2 = two events (X2), as in AssignedFlow.
+    Private Const AbsoluteTimeAtX1Time As Integer = 1
+    Private Const AbsoluteTimeAtX2Time As Integer = 2
 
     ''' <summary>
     ''' Appends one label/status pair per checked property, starting after the current

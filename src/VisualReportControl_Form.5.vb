@@ -457,12 +457,12 @@ Partial Friend Class VisualReportControl_Form
         If CType(Sender, System.Windows.Forms.Button).Name.ToUpper.Contains("PIPE") Then
             GRD_Display = GRD_DisplayPipes
             LST_Show = SelSpec.LST_ShowPipes
-            SelSpec.AllowOnlyObjType = PipeType
+            SelSpec.AllowOnlyObjType = SelectSpecial_Form.AllowObjType.AllowOnlyPipes
             IsPipeGrid = True
         Else
             GRD_Display = GRD_DisplayJunctions
             LST_Show = SelSpec.LST_ShowJcts
-            SelSpec.AllowOnlyObjType = JctType
+            SelSpec.AllowOnlyObjType = SelectSpecial_Form.AllowObjType.AllowOnlyJunctions
             IsPipeGrid = False
         End If
 

@@ -104,7 +104,7 @@ Partial Class Workspace_Form
         Dim NewNumber As Integer
         Dim OldNumber As Integer
         Dim DeletedBtwnMorphSN As Integer
-        Dim jdOldJct As JctDesignationEnum = CType(4, JctDesignationEnum)
+        Dim jdOldJct As copylevelCopyMeFromDataLevel = copylevelCopyMeFromDataLevel.copylevelMorph
         Dim junctiontext As String
         Dim ScenWithDeleted As Dictionary(Of Integer, String)
         ' Result 0 removes the new junction and returns 0. Result 1 gives the new junction the old

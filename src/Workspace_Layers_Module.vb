@@ -226,7 +226,7 @@ Partial Module Workspace_Layers_Module
                             If UseOldModelJctColors = True And GlobalDeclarations.JctObj(Workspace_Mod.JctIndexFromTag(NewRow.LayerObjectTag)).WSLabelColor <> Color.Empty Then
                                 NewRow.Color = ColorTranslator.ToOle(GlobalDeclarations.JctObj(Workspace_Mod.JctIndexFromTag(NewRow.LayerObjectTag)).WSLabelColor)
                             ElseIf LayerSettingsRow.JunctionColor = -1 Then
-                                NewRow.Color = ColorTranslator.ToOle(ComponentData.ToolboxData(CType(GlobalDeclarations.JctObj(Workspace_Mod.JctIndexFromTag(JTag)).JctType, ComponentData.ElemType)).UserDefaultColor)
+                                NewRow.Color = ColorTranslator.ToOle(ComponentData.ToolboxData(GlobalDeclarations.JctObj(Workspace_Mod.JctIndexFromTag(JTag)).JctType).UserDefaultColor)
                             Else
                                 NewRow.Color = LayerSettingsRow.JunctionColor
                             End If
@@ -269,7 +269,7 @@ Partial Module Workspace_Layers_Module
                             NewRow.Color = ObjRow.Color
                             NewRow.Size = ObjRow.Size
                         Else
-                            NewRow.Color = ColorTranslator.ToOle(ComponentData.ToolboxData(CType(GlobalDeclarations.JctObj(Workspace_Mod.JctIndexFromTag(JTag)).JctType, ComponentData.ElemType)).UserDefaultColor)
+                            NewRow.Color = ColorTranslator.ToOle(ComponentData.ToolboxData(GlobalDeclarations.JctObj(Workspace_Mod.JctIndexFromTag(JTag)).JctType).UserDefaultColor)
                             NewRow.Size = LayerSettingsRow.JunctionSize
                         End If
 

@@ -145,7 +145,7 @@ Partial Class ExcelExportManager
 
 		' Any grid whose tag equals one of these 29 entries is treated as a junction grid.
 		For i As Integer = 1 To 29
-			If FORMOutput(i) = QuickGrid.Tag Then
+			If FORMOutput.GridTagJctAll(i) = QuickGrid.Tag Then
 				ObjectType = objtypesEnum.objtypeJct ' generic constraints or pipes
 				GoTo AllInfoFound
 			End If

@@ -163,7 +163,7 @@ Friend Class DataComplete
 		ElseIf Group = CodeBase.AnalysisSetup.Group.ANS Then
 			' ANS status comes from checklist entry 4, not from a data object. Any nonzero entry
 			' counts as Defined.
-			If FORMMDI.CheckList(4) Then
+			If FORMMDI.CheckList_Status(4) Then
 				Return CodeBase.AnalysisSetup.Status.Defined
 			Else
 				Return CodeBase.AnalysisSetup.Status.Undefined
@@ -244,7 +244,7 @@ Friend Class DataComplete
 					Dim UpdatedStatus As Status = Status(Group)
 					' The checklist entry is 0 only for Undefined. Optional and other statuses set
 					' it to 1.
-					FORMMDI.CheckList(ChecklistItem) = If(UpdatedStatus = CodeBase.AnalysisSetup.Status.Undefined, 0, 1)
+					FORMMDI.CheckList_Status(ChecklistItem) = If(UpdatedStatus = CodeBase.AnalysisSetup.Status.Undefined, 0, 1)
 				End If
 			Next
 		Catch ex As Exception
@@ -257,7 +257,7 @@ Friend Class DataComplete
 
 	Friend Function UpdateChecklistStatus_MultipleFluids() As Status
 		' When fluid entry 2 is already 0, this returns Defined without scanning the pipes.
-		If FORMMDI.CheckList(2) = 0 Then Return CodeBase.AnalysisSetup.Status.Defined
+		If FORMMDI.CheckList_Status(2) = 0 Then Return CodeBase.AnalysisSetup.Status.Defined
 		Dim PipesWithQuestionableMultiFluid As New List(Of Integer)
 		Dim LocalFluidStatus As Status 'temporarily holds fluid status for pipe & associated multi-fluids
 		If Not FluidData.LocalFluidData.VariableProperties = 1 And Not FluidData.LocalFluidData.VariableProperties = 3 Then Return CodeBase.AnalysisSetup.Status.Defined 'Variable solid concentration or boussinesq allowed for multiple fluids
@@ -269,11 +269,11 @@ Friend Class DataComplete
 			If LocalFluidStatus = CodeBase.AnalysisSetup.Status.Undefined Then
 				' Clears the fluid entry but keeps scanning, so the warning lists every failing
 				' pipe and not just the first.
-				FORMMDI.CheckList(2) = 0
+				FORMMDI.CheckList_Status(2) = 0
 				PipesWithQuestionableMultiFluid.Add(PipeObj(PipeIndx).Number)
 			End If
 		Next
-		If FORMMDI.CheckList(2) = 0 Then
+		If FORMMDI.CheckList_Status(2) = 0 Then
 			FORMMDI.ModelReady = False
 			Dim WarningText As String = ""
 			For Each PipeNumber As Integer In PipesWithQuestionableMultiFluid
