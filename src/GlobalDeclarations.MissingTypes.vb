@@ -122,7 +122,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.4.vb.</summary>
     Public Enum DemoTypes
-        WaterHammerDemo
+        ' A demo whose number is not known: -1 matches no DemoType (0 is no demo).
+        WaterHammerDemo = -1
     End Enum
     ''' <summary>Used in Version.vb.</summary>
     Public Enum DemoVersionTypes

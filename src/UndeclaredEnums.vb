@@ -4549,9 +4549,11 @@ End Enum
 
 ''' <summary>Used in Dialog_Mod_CB11.vb.</summary>
 Public Enum eDemoType
-    eDemo_Model
-    eDemo_Sample
-    eDemo_None
+    ' DemoType 0 is no demo (AutoSave.vb, FileIO_Mod.17.vb); the messages name Demo Option 1 and 3,
+    ' and 4 is the demo version that may not save (ScenarioManager.7.vb).
+    eDemo_Model = 1
+    eDemo_Sample = 3
+    eDemo_None = 4
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
@@ -7214,12 +7216,15 @@ End Enum
 
 ''' <summary>Used in Scenario.2.vb.</summary>
 Public Enum DemoMode
-    Edition_Demo
+    ' The demo version (DemoType 4, ScenarioManager.7.vb); never 0, which is no demo.
+    Edition_Demo = 4
 End Enum
 
 ''' <summary>Used in Dialog_Mod.2.vb.</summary>
 Public Enum DemoLevels
-    Utilities
+    ' A demo level whose number is not known: -1 matches no DemoType (0 is no demo), so no module
+    ' is enabled by it.
+    Utilities = -1
 End Enum
 
 ''' <summary>Used in DatabaseObject.vb.</summary>
@@ -7314,7 +7319,8 @@ End Enum
 
 ''' <summary>Used in SolveMod.27.vb.</summary>
 Public Enum CompMode
-    dem05
+    ' A demo type, never 0 (DemoType 0 is no demo); 5 from the name.
+    dem05 = 5
 End Enum
 
 ''' <summary>Used in HeatExchanger.4.vb.</summary>
