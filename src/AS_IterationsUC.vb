@@ -247,7 +247,7 @@ Friend Class AS_IterationsUC
             ' write the defaults file
             Write_INI_SolutionPreferences()
             ' bhm is assigned back after writing. TransferSolutionData has already set
-            ' FORMMDI.Iteration by this point.
+            ' FORMMDI(0) by this point.
             IterationData.SolutionCtrlInfo = DefGen
             ' put the cursor back and get out
             System.Windows.Forms.Cursor.Current = Cursors.Default
@@ -485,7 +485,7 @@ Friend Class AS_IterationsUC
 
     ''' <summary>
     ''' Only All and General transfer anything. Other blocks leave bhm untouched but still set
-    ''' FORMMDI.Iteration to True.
+    ''' FORMMDI(0) to True.
     ''' </summary>
     Friend Sub TransferSolutionData(Optional ByVal DataBlockToTransfer As SolutionControlDataBlock = SolutionControlDataBlock.All)
 
@@ -499,7 +499,7 @@ Friend Class AS_IterationsUC
 
         ' False here when a fixed relaxation, the global iteration limit or the local iteration
         ' limit came out as zero.
-        FORMMDI.Iteration = CompleteDefinition
+        FORMMDI(0) = CompleteDefinition
 
     End Sub
 

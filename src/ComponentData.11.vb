@@ -34,8 +34,8 @@ Partial Module ComponentData
         LocalUDT.ViscosityUnits = "None"
         LocalUDT.BulkModulusUnits = "None"
         LocalUDT.VaporPressureUnits = "None"
-        LocalUDT.DatabaseSource = Common.DatabaseChoiceEnum.dbSIWindowsSource
-        LocalUDT.InterpolationAccuracy = Interpolate.AccuracyEnum.InterpolationAccuracy
+        LocalUDT.DatabaseSource = FluidDatabase.RENVEVIAStandard
+        LocalUDT.InterpolationAccuracy = FluidAccuracyEnum.LowAccuracy
         LocalUDT.StateModel = StateModelEnum.StateModelRedlichKwong
         LocalUDT.EnthalpyModel = EnthalpyModelEnum.EnthalpyModelGeneralized
         LocalUDT.GammaAccuracy = 1

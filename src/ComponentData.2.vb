@@ -728,11 +728,11 @@ Partial Module ComponentData
         ' Flow types other than these four return Nothing.
         Select Case LocalFlowType
             Case FlowTypes.Std
-                Return ParameterData.PreferredUnits(Params.StdVolumeFlow).Trim
+                Return ParameterData.PreferredUnits(UnitFamilyEnum.VolumeFlow).Trim
             Case FlowTypes.Act
-                Return ParameterData.PreferredUnits(Params.VolumeFlow).Trim
+                Return ParameterData.PreferredUnits(UnitFamilyEnum.VolumeFlow).Trim
             Case FlowTypes.Mass
-                Return ParameterData.PreferredUnits(Params.MassFlow).Trim
+                Return ParameterData.PreferredUnits(UnitsType.unitsMassFlow).Trim
             Case FlowTypes.None
                 Return "None"
                 'Never occurs, but here to cover possible future changes
@@ -746,12 +746,12 @@ Partial Module ComponentData
         ' types return Nothing.
         Select Case LocalPressureType
             Case PressureTypes.Absolute
-                Return ParameterData.PreferredUnits(Params.Pressure).Trim
+                Return ParameterData.PreferredUnits(UnitFamilyEnum.Pressure).Trim
             Case PressureTypes.Gauge
                 If Differential Then
-                    Return ParameterData.PreferredUnits(Params.DiffPressure).Trim
+                    Return ParameterData.PreferredUnits(UnitFamilyEnum.PressureDeltaSIPopupFamily).Trim
                 Else
-                    Return ParameterData.PreferredUnits(Params.GaugePressure).Trim
+                    Return ParameterData.PreferredUnits(UnitFamilyEnum.Pressure).Trim
                 End If
         End Select
 

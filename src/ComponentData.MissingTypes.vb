@@ -94,15 +94,15 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
     Public Enum FluidAccuracyEnum
-        HighAccuracy
-        LowAccuracy
+        HighAccuracy = 1 ' stored codes: High 1, Standard 2 (AS_Fluid_GasUC transfer)
+        LowAccuracy = 2
     End Enum
     ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
     Public Enum FluidDatabase
-        RENVEVIAStandard
-        ChempakDB
-        ASME1967
-        REFPROP
+        RENVEVIAStandard = 1 ' SystemData.DatabaseSource codes the property routines test
+        ChempakDB = 2
+        ASME1967 = 4
+        REFPROP = 6
     End Enum
     ''' <summary>Used in SOLVMOD2.30.vb.</summary>
     Public Enum FluidDatabaseSource

@@ -60,7 +60,7 @@ Friend Class CreateCvVsTime_Form
       .ColAlignment(1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightBottom
       .ColAlignment(2) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightBottom
       .TextMatrix(0, 0) = "Data" & vbCrLf & "Point"
-      .TextMatrix(0, 1) = "Time" & vbCrLf & "(" & GetPrefUnit(PreferredUnits.SecDisplay) & ")"
+      .TextMatrix(0, 1) = "Time" & vbCrLf & "(" & GetPreferredUnitDisplayName(PreferredUnits.SecDisplay) & ")"
       Select Case CurrentCvOrKv
         Case CvOrKvEnum.Cv
           .TextMatrix(0, 2) = "Cv"
@@ -131,8 +131,8 @@ Friend Class CreateCvVsTime_Form
         SetGridMaxRows(GRD_CvVsTime, 1)
       SetCvVsTimeGridHeaders()
       End With
-      Me.LBL_TimeUnits.Text = "(" & GetPrefUnit(PreferredUnits.SecDisplay) & ")"
-      Me.LBL_TimeIncUnits.Text = "(" & GetPrefUnit(PreferredUnits.SecDisplay) & ")"
+      Me.LBL_TimeUnits.Text = "(" & GetPreferredUnitDisplayName(PreferredUnits.SecDisplay) & ")"
+      Me.LBL_TimeIncUnits.Text = "(" & GetPreferredUnitDisplayName(PreferredUnits.SecDisplay) & ")"
       Select Case TransientType
         Case cvtimeTypeEnum.cvtimeClosing
           Me.OPT_Transient_Closing.Checked = True
@@ -640,7 +640,7 @@ Friend Class CreateCvVsTime_Form
       Case graphtypeEnum.graphtypeCvVsTime
         With LocalDataSet
           If .NumDataPoints > 0 Then
-            .XUnits = "Time (" & GetPrefUnit(PreferredUnits.SecDisplay) & ")"
+            .XUnits = "Time (" & GetPreferredUnitDisplayName(PreferredUnits.SecDisplay) & ")"
             Select Case CurrentCvOrKv
               Case CvOrKvEnum.Cv
                 .YUnits(1) = "Cv"

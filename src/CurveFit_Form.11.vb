@@ -158,7 +158,7 @@ Partial Friend Class CurveFit_Form
                             ' And evaluates both calls, so PhysicalPropertyIsPolynomial runs even
                             ' when the property does not exist. Columns failing either test keep
                             ' their previous header text.
-                            If mvarFluidObj.PhysicalPropertyExists(ColPropertyObjIndex(I)) And mvarFluidObj.PhysicalPropertyIsPolynomial(ColPropertyObjIndex(I)) Then
+                            If mvarFluidObj.PhysicalPropertyIsUsed(ColPropertyObjIndex(I)) And mvarFluidObj.PhysicalPropertyIsPolynomial(ColPropertyObjIndex(I)) Then
                                 .FixedAlignment(I) = 5
                                 .ColAlignment(I) = 8
                                 tstr = GetColDataTypeStringForCol(I)

@@ -432,7 +432,7 @@ ErrHand:
 
                     ' Other independent variables are always shown unitless, as Percent.
                     StrUnit = "Percent"
-                    GRD_Data.set_Cell(CellPropertySettings.flexcpText, 2, UnitFamilyIndex, GetCustomDisplayUnit(UnitFamily.Unitless, StrUnit))
+                    GRD_Data.set_Cell(CellPropertySettings.flexcpText, 2, UnitFamilyIndex, GetCustomDisplayUnit(UnitFamiliesEnum.Unitless, StrUnit))
                     ColUnits(UnitFamilyIndex) = StrUnit
             End Select
             'property data

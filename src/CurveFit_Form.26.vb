@@ -149,17 +149,17 @@ Partial Friend Class CurveFit_Form
                     ' If IndependentVariableType is neither power law nor Herschel-Bulkley, no
                     ' branch assigns a value, so the function returns Nothing rather than "".
                     Select Case mvarFluidObj.IndependentVariableType
-                        Case Fluid_Mod.VariableTypePowerLaw
+                        Case variablepropertyCode.varpropTemperaturePowerLaw
                             GetColDataTypeStringForCol = "Power Law K"
-                        Case Fluid_Mod.VariableTypeHerschelBulkley
+                        Case variablepropertyCode.varpropHerschelBulkley
                             GetColDataTypeStringForCol = "H-B K"
                     End Select
                 Case colDataTypeEnum.colDataTypePowerLawN
                     ' Same as above: any other IndependentVariableType returns Nothing, not "".
                     Select Case mvarFluidObj.IndependentVariableType
-                        Case Fluid_Mod.VariableTypePowerLaw
+                        Case variablepropertyCode.varpropTemperaturePowerLaw
                             GetColDataTypeStringForCol = "Power Law n"
-                        Case Fluid_Mod.VariableTypeHerschelBulkley
+                        Case variablepropertyCode.varpropHerschelBulkley
                             GetColDataTypeStringForCol = "H-B n"
                     End Select
                 Case Else

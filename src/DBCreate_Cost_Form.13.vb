@@ -346,12 +346,12 @@ Partial Friend Class DBCreate_Cost_Form
                 ElseIf costGroup.CostItem(Row).CostPer = Optimization_Mod.costperEnum.costperDiameter Then
                     CostPer = Optimization_Mod.costperEnum.costperDiameter
                     CostType = "Diameter"
-                    Units = ParameterData.PreferredUnits(datatypeEnum.Diameter)
+                    Units = ParameterData.PreferredUnits(eUnitFamily.Diameter)
                     create = True
                 ElseIf costGroup.CostItem(Row).CostPer = Optimization_Mod.costperEnum.costperPower Then
                     CostPer = Optimization_Mod.costperEnum.costperPower
                     CostType = "Power"
-                    Units = ParameterData.PreferredUnits(datatypeEnum.Power)
+                    Units = ParameterData.PreferredUnits(eUnitFamily.Power)
                     create = True
                 Else
                     Debug.Assert(EXE_Mode, "Junction cost units must be Diameter units for cost by diameter, or Power units for cost by power.")

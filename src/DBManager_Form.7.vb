@@ -671,6 +671,7 @@ Partial Friend Class DBManager_Form
 	Private Sub TVW_AvailableDB_NodeClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TVW_AvailableDB.NodeMouseClick
 		TVW_AvailableDB.SelectedNode = e.Node
 		LBL_FileName.Text = e.Node.Name
+		EnableConnectionButtons(1)
 	End Sub
 
 	Private Sub TVW_AvailableDB_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TVW_AvailableDB.NodeMouseDoubleClick
@@ -686,7 +687,7 @@ Partial Friend Class DBManager_Form
 		TVW_ConnectedDB.SelectedNode = e.Node
 		LST_ConnectedDB.BindStart()
 		LST_ConnectedDB.BindEnd()
-		BTN_DisconnectDB.Enabled = e.Node IsNot Nothing
+		EnableConnectionButtons(If(e.Node Is Nothing, 0, 2))
 		If e.Node Is Nothing OrElse e.Node.Tag Is Nothing Then Exit Sub
 
 		With DatabaseObj(CInteger(e.Node.Tag, False))

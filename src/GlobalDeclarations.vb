@@ -4293,12 +4293,14 @@ Friend Module GlobalDeclarations
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
         globalmultPipeFrictionFact = 11
-        globalmultValveMaterial = 12
-        globalmultJctShapeFlanged = 13
-        globalmultAddLossTFG = 14
-        globalmultPipeComp = 15
-        globalmultJctComp = 16
-        globalmultPipeComp_AddLoss = 17
+        ' Last multiplier of each grid row (pipe, junction, fittings/losses), the ends of the
+        ' row loops in DBManager_Form and DBCreate_Cost_Form, whose grids have three cost columns.
+        globalmultValveMaterial = 3
+        globalmultJctShapeFlanged = 6
+        globalmultAddLossTFG = 10
+        globalmultPipeComp = 3
+        globalmultJctComp = 6
+        globalmultPipeComp_AddLoss = 10
     End Enum
 
     Friend Enum gridcellborderEnum
@@ -4502,11 +4504,11 @@ Friend Module GlobalDeclarations
         optlevelDiscrete = 5
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
-        optlevelAll = 6
+        optlevelAll = 5 ' a sized pipe: OptimizeFlag 5 (SizingCostAssignments_UC, ActionSet undo)
         optlevelSizingVariable = 7
         optlevelConstant = 8
         optlevelSizingLocked = 9
-        optlevelDiameterMaterialInstallAndMaint = 10
+        optlevelDiameterMaterialInstallAndMaint = 5 ' a sized pipe, as optlevelAll
         optlevelDiameterMaterial = 11
         optLevelContinuousConstrained = 12
         optLevelContinuousUnconstrained = 13

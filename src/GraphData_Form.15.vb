@@ -439,7 +439,7 @@ Partial Friend Class GraphData_Form
         LoadPipeProfileParametersIntoList()
         ' Pressure is preferred to HGL; if it is not in the list, the default selection stays.
         Try 'set Pressure not HGL
-            cmb_ProfileParameters.RENVEVIAListSetSelectedItem(Sheet.Pressure, True)
+            cmb_ProfileParameters.RENVEVIAListSetSelectedItem(GraphProfileEnum.GraphProfilePressureStatic, True)
         Catch ex As Exception
 
         End Try

@@ -486,7 +486,7 @@ Partial Friend Class Graph_UC
                     ' Steps outside 0 to Numsteps add no series, except for the -999 marker
                     ' handled next.
                     If intTimeStep >= 0 And intTimeStep <= Numsteps Then
-                        If Me.PlotType = CodeBase.GlobalEnumerations.PlotTypeEnum.Profile Then
+                        If Me.PlotType = CodeBase.GlobalDeclarations.GraphTypeEnum.Profile Then
                             AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(AFTGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
                         End If
                     ElseIf intTimeStep = -999 Then ' case of averaging and we are after the start time
@@ -499,7 +499,7 @@ Partial Friend Class Graph_UC
 
                     If CurrentStep >= 0 And CurrentStep <= ComponentData.TransientControl.TotalTimeSteps Then
                         TransOutFile.OpenFile(False, -1, False, False)
-                        If Me.PlotType = CodeBase.GlobalEnumerations.PlotTypeEnum.Profile Then
+                        If Me.PlotType = CodeBase.GlobalDeclarations.GraphTypeEnum.Profile Then
                             AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(AFTGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
                         End If
                         If Me.AnimationType = paramValEnum.paramValAnimateOutfile Then TransOutFile.CloseFile(False) ' do this to get the profile

@@ -65,9 +65,9 @@ Partial Friend Class Pump
             With mvarTransientData(Index)
                 .ClearAllXYData()
                 ' The cleared set keeps a single Y group, whose units are reset to "None" below,
-                ' while X takes the preferred discharge head units.
+                ' while X takes the preferred time units.
                 .ResetNumYGroups(1)
-                .XUnits = ComponentData.ParameterData.PreferredUnits(JctData.TransientDataType.DischargeHead) 'need to set this UOM
+                .XUnits = ComponentData.ParameterData.PreferredUnits(TIME_UNITS) 'need to set this UOM
                 .YUnits(1) = "None"
             End With
         End If

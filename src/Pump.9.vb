@@ -273,7 +273,7 @@ Partial Friend Class Pump
 
                             ' Standard flow converts straight to mass flow. Volume flow goes
                             ' through CFS times density, so 2 cfs at 0.07 gives 0.14.
-                            If FlowType = CodeBase.PumpConfig.pumpFlowStd Then
+                            If FlowType = FlowTypeEnum.TYPE_MASSFLOW Then
                                 tmpUK = Flowrate * Convert_To_lbm_s(FlowUnits, -1, -1)
                             Else
                                 tmpUK = Flowrate * Convert_To_CFS(FlowUnits) * tmpDensity
@@ -386,10 +386,10 @@ Partial Friend Class Pump
 
                         ' A FlowType other than volume or standard leaves uk2 at 0.
                         Select Case FlowType
-                            Case CodeBase.PumpConfig.pumpFlowVol
+                            Case FlowTypeEnum.TYPE_VOLFLOW
                                 'Flow has to be lbm/sec
                                 uk2 = Flowrate * Convert_To_CFS(FlowUnits) * tmpDensity 'Convert to lb/sec
-                            Case CodeBase.PumpConfig.pumpFlowStd
+                            Case FlowTypeEnum.TYPE_MASSFLOW
                                 uk2 = Flowrate * Convert_To_lbm_s(FlowUnits, -1, -1)
                         End Select
 

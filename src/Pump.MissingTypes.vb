@@ -5,7 +5,7 @@
 Partial Class Pump
     ''' <summary>Used in Pump.10.vb.</summary>
     Public Enum DerateMethodEnum
-        FromPercentFines
+        FromPercentFines = 1 ' the ANSI/HI method (SlurryDerateMethodEnum.SlurryDerateMethodHI), the one with percent fines; Pump.11.vb tests the same values as 1
     End Enum
     ''' <summary>Used in CurveFit_Form.20.vb.</summary>
     Public Enum eDefinedBy

@@ -607,16 +607,16 @@ Partial Friend Class ReliefValve_Form
                 TXT_Check.Text = .EditText
                 Select Case eventArgs.Col
                     Case 1 'diameter
-                        CheckParameterMagnitude(TXT_Check, "Diameter", 0, , , Positive, AnyInputErrors)
+                        CheckParameterMagnitude(TXT_Check, "Diameter", 0, , , magnitudeValueTypeEnum.magnitudeNoMaximum, AnyInputErrors)
                     Case 2 'multiplier
-                        CheckParameterMagnitude(TXT_Check, "Multiplier", 0, , , Positive, AnyInputErrors)
+                        CheckParameterMagnitude(TXT_Check, "Multiplier", 0, , , magnitudeValueTypeEnum.magnitudeNoMaximum, AnyInputErrors)
 
                     Case 3 'adder
                         ' The adder column is range checked only for the constant loss options;
                         ' for other options any real number is accepted. The column's header text
                         ' is used as the parameter name in the message.
                         If OPT_Loss_CvConstant.Checked Or OPT_Loss_KConstant.Checked Or OPT_Loss_KvConstant.Checked Then
-                            CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0, , , Positive, AnyInputErrors)
+                            CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0, , , magnitudeValueTypeEnum.magnitudeNoMaximum, AnyInputErrors)
                         End If
                 End Select
 

@@ -1439,7 +1439,7 @@ Friend Class ResultsDiagram_Form
             ' the shared print settings.
             newgoview.Document = GoView1.Document.Copy()
             newgoview.Margin = New Padding(10)
-            newgoview.AFTPageConfiguration = PrintPageConfigs(AFTDiagram.AFTDiagramEnum.eResultsDiagram).Clone()
+            newgoview.AFTPageConfiguration = PrintPageConfigs(PrimaryWindowEnum.OUTPUT_WINDOW).Clone()
             newgoview.AFTPageConfiguration.ExportAs = ExportEnum.none
             newgoview.AFTPageConfiguration.Scaling = 120
             newgoview.RescaleToFit()

@@ -1568,7 +1568,7 @@ Friend Class ScenarioMgr_UC
         Dim lscenarioMainIndex As Integer
         Dim nd() As TreeNode
         If (FORMMDI.RecoveryFileUpdateInProgress = True Or FORMMDI.AutoSaveThreadInProgress = True) AndAlso
-        SaveStatus <= Workspace_Mod.SaveStatusEnum.SaveOccuredandlockcreated Then
+        SaveStatus <= SaveStatusEnum.SaveOccuredandlockcreated Then
             Dim temptxt As String
             If FORMMDI.RecoveryFileUpdateInProgress = True Then
                 temptxt = "The Recovery file is currently being updated. Please wait until the update completes before changing Scenarios."

@@ -113,7 +113,7 @@ Partial Friend Class TransientOutputFile
         ReDim ValveParamRecOrder(31)
         ' Each rupture item adds two to the valve count, so a model with 3 valves and 1 rupture
         ' item stores 5 valve blocks per step.
-        NumValvesInFile = ComponentData.NumberOfComponentTypes(JunctionTypeEnum.VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.SCREEN_LOSS) + (2 * ComponentData.NumberOfComponentTypes(objtypeRupture))
+        NumValvesInFile = ComponentData.NumberOfComponentTypes(JunctionTypeEnum.VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) + ComponentData.NumberOfComponentTypes(JunctionTypeEnum.SCREEN_LOSS) + (2 * ComponentData.NumberOfComponentTypes(JunctionTypeEnum.RuptureDisk))
         If NumValvesInFile > 0 Then
             For Pcnt = 1 To 31
                 IncludeData = False

@@ -1332,6 +1332,7 @@ Public Enum eUnitFamily
     HeatRate = 25
     PowerPerLen = 43
     Time = 24
+    Power = 9
 End Enum
 
 ''' <summary>Used in Fluid_Mod.vb.</summary>
@@ -1679,12 +1680,15 @@ End Enum
 
 ''' <summary>Used in Fluid_Mod.vb.</summary>
 Public Enum variablepropertyCode
-    varpropSolids
-    varpropTemperaturePowerLaw
-    varpropAllTemperature
-    varpropSolidBingham
-    varpropTemperatureBingham
-    varpropHerschelBulkley
+    ' Values of Fluid.IndependentVariableType: Fluid.InterpolatedColumn reads the Newtonian columns for
+    ' 0 and 1, power-law K and n for 3, and K, n and yield stress for 5; SolveMod.63.vb takes 0 as
+    ' temperature. 2 and 4 follow the order of Fluid_Mod.FluidIndVarText.
+    varpropSolids = 1
+    varpropTemperaturePowerLaw = 3
+    varpropAllTemperature = 0
+    varpropSolidBingham = 2
+    varpropTemperatureBingham = 4
+    varpropHerschelBulkley = 5
 End Enum
 
 ''' <summary>Used in Pipe_Cls.5.vb.</summary>
@@ -2081,11 +2085,13 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
 Public Enum FluidDatabase
-    AFTStandard
-    Chempak
-    Engineering
-    NoneDefined
-    RefProp
+    ' SystemData.DatabaseSource codes the property routines test (1 standard, 2 Chempak, 4 steam
+    ' tables, 6 REFPROP), as in ComponentData.FluidDatabase.
+    AFTStandard = 1
+    Chempak = 2
+    Engineering = 4
+    NoneDefined = 0
+    RefProp = 6
 End Enum
 
 ''' <summary>Used in CommonStrings.vb.</summary>
@@ -2805,11 +2811,11 @@ End Enum
 ''' <summary>Used in Optimization_Mod.13.vb, SizingObjective_UC.2.vb, SolveMod.76.vb.</summary>
 Public Enum OptimizeLevelEnum
     optoptZero
-    OLCostOnly
-    OLReportOnly
-    OLDiscrete
-    OLContinious
-    SizeDiscrete
+    OLCostOnly = 0 ' OptimizeLevel as stored (optlevelEnum): 0 no sizing, 2 cost report only, 4 continuous, 5 discrete
+    OLReportOnly = 2
+    OLDiscrete = 5
+    OLContinious = 4
+    SizeDiscrete = 5
 End Enum
 
 ''' <summary>Used in Pump.17.vb.</summary>
@@ -3152,6 +3158,10 @@ Public Enum ThermalEffTypeEnum
     IsothermalInput
     PolytropicInput
     ThermalEffDecimalInput
+    ' Pump heat added (Pump.ThermalEffType), numbered as the Tag of the pump form's FRM_Thermal options.
+    PERCENT_IDEAL = 0
+    PERCENT_INEFF = 1
+    USER_SPECIFIED = 2
 End Enum
 
 ''' <summary>Used in Tank_Form.7.vb.</summary>
@@ -3167,13 +3177,16 @@ Public Enum SolutionMethodEnum
     SolutionMethod_SolveAutomatic
     LinearTheory
     Linearized
-    ManualSolutionMethod
-    IsothermalPipeModel
-    NodeEnergyBalanceMethod
-    PressureLoss
-    ModifiedPressureLoss
-    AdiabaticSteamSolution
-    LNSrchOnAllFlows
+    ' Stored method codes (SolutionCtrlInfo.SolutionMethod): 2 Mach march, 3 length march, 4 Mach
+    ' march with length limits, 5 length march with Mach limits, 6 lumped adiabatic, 7 lumped
+    ' isothermal.
+    ManualSolutionMethod = 6
+    IsothermalPipeModel = 7
+    NodeEnergyBalanceMethod = 2
+    PressureLoss = 4
+    ModifiedPressureLoss = 3
+    AdiabaticSteamSolution = 5
+    LNSrchOnAllFlows = 9
 End Enum
 
 ''' <summary>Used in Pump_Form.21.vb.</summary>
@@ -3977,10 +3990,12 @@ Public Enum SolverParameterEnum
 End Enum
 
 ''' <summary>Used in ScenarioManager.10.vb, Workspace_Mod.7.vb.</summary>
+''' Compared with FileIO_Mod.SaveStatus, so the numbers are those of FileIO_Mod.SaveStateEnum.
 Public Enum SaveStatusEnum
-    notSaving
-    preparingToSave
-    Writing
+    notSaving = 1 ' NotInProgress
+    preparingToSave = 2 ' Started
+    Writing = 3 ' Headers, the first step that writes
+    SaveOccuredandlockcreated = 21 ' Complete
 End Enum
 
 ''' <summary>Used in AFTAPI.2.vb, ComponentData.13.VB, Junction_Mod.4.vb and 5 more.</summary>
@@ -4053,7 +4068,7 @@ End Enum
 
 ''' <summary>Used in ChangeUnits_Form.vb, ComponentData.17.vb, CreateCvVsTime_Form.vb and 5 more.</summary>
 Public Enum PreferredUnits
-    SecDisplay
+    SecDisplay = 24 ' the Time family (Units_Mod.UnitFamily(24)): time columns and labels show the preferred time unit
 End Enum
 
 ''' <summary>Used in Bend_Form.4.vb.</summary>
@@ -4700,9 +4715,10 @@ Public Enum ShowNumberEnums
 End Enum
 
 ''' <summary>Used in Scenario.15.vb.</summary>
+''' Compared with FileIO_Mod.SaveStatus, so the numbers are those of FileIO_Mod.SaveStateEnum.
 Public Enum SaveState
-    SaveInProgress
-    SaveRequested
+    SaveInProgress = 20 ' the last step before Complete
+    SaveRequested = 2 ' Started
 End Enum
 
 ''' <summary>Used in ExcelExportManager_Form.15.vb.</summary>
@@ -5607,7 +5623,7 @@ End Enum
 
 ''' <summary>Used in Valve_Form.11.vb.</summary>
 Public Enum PipeExitType
-    exitPressure
+    exitPressure = -1 ' an exit valve stores ExitType -1 (Valve_Form.13.vb; Valve.2.vb shows -1 as "Yes")
 End Enum
 
 ''' <summary>Used in Common_Mod.vb, MDI_Form.CommandClick.vb.</summary>
@@ -6563,7 +6579,7 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb.</summary>
 Public Enum UnitsSystemOptionEnum
-    US12_hr_kw
+    US12_hr_kw = 12 ' a digit count: the other callers of the pump curve comparison pass 12
 End Enum
 
 ''' <summary>Used in ControlValve_Form.5.vb.</summary>

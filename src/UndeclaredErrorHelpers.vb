@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Error and log helpers that the program's code calls by name but that were declared nowhere.
 ''' Each writes to the application log through CommonFiles.Outputlog; the ones whose names say
-''' they show or display an error also tell the user.
+''' they show or display an error also tell the user through the program's ShowMessage.
 ''' </summary>
 Friend Module UndeclaredErrorHelpers
 
@@ -28,7 +28,7 @@ Friend Module UndeclaredErrorHelpers
     ''' <summary>Logs the error in E and shows it to the user.</summary>
     Friend Sub DisplayGeneralError(ByVal Where As String, ByVal E As ErrObject)
         ErrorMessage(Where, E)
-        MsgBox("Error " & E.Number & " in " & Where & ": " & E.Description, MsgBoxStyle.Exclamation)
+        ShowMessage("Error " & E.Number & " in " & Where & ": " & E.Description, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 
     ''' <summary>Logs the error in Err and shows it to the user.</summary>
@@ -80,7 +80,7 @@ Friend Module UndeclaredErrorHelpers
     ''' <summary>Shows a warning to the user and logs it.</summary>
     Friend Sub WarningBox(ByVal Message As String)
         Outputlog(Message)
-        MsgBox(Message, MsgBoxStyle.Exclamation)
+        ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 
 End Module

@@ -26,7 +26,7 @@ Partial Friend Class Valve
         ControlData = True
         ' Back pressure is checked only for a pipe exit junction, and back temperature only when
         ' heat transfer is also modeled.
-        If ExitType = GlobalDeclarations.pipeExitType Then
+        If ExitType = PipeExitType.exitPressure Then
             mvarNumPropDefs = mvarNumPropDefs + 1
             mvarPropDefString(mvarNumPropDefs) = "Back Pressure"
             If Not CommonStrings.UnitsExist((BackPressureUnits)) Then
@@ -50,10 +50,10 @@ Partial Friend Class Valve
 
         ' For variable K, entries are added only for the Kd/K1/Ki method; the other Darby 3K types
         ' add no loss entry at all.
-        If LossType = GlobalDeclarations.lossValveVariableK Then
+        If LossType = GlobalDeclarations.lossModelEnum.lossModelDarby3K Then
             'for the original code this was never needed
 
-            If Darby3KLossType = GlobalDeclarations.K_UseKd_K1_and_Ki Then  'needed since the cases below were range Select Cases
+            If Darby3KLossType = GlobalDeclarations.darby3KLossTypeValveEnum.darby3KLossTypeValveUser Then  'needed since the cases below were range Select Cases
                 mvarNumPropDefs = mvarNumPropDefs + 1
                 mvarPropDefString(mvarNumPropDefs) = "K1"
                 ' K1 comes from mvarUserLossValue, Ki from mvarUserLossValue2 and Kd from
@@ -92,7 +92,7 @@ Partial Friend Class Valve
 
             End If 'special case for Variable K coefficient valve
 
-        ElseIf LossType = GlobalDeclarations.lossValveEquivLength Then  'use jct data as length
+        ElseIf LossType = GlobalDeclarations.lossModelEnum.lossModelEquivLength Then  'use jct data as length
             mvarNumPropDefs = mvarNumPropDefs + 1
             mvarPropDefString(mvarNumPropDefs) = "Equivalent Length"
             ' Zero length is accepted; a negative length or units of "None" marks the entry
@@ -110,7 +110,7 @@ Partial Friend Class Valve
             mvarPropDefString(mvarNumPropDefs) = "Loss Value"
             Select Case LossType
 
-                Case GlobalDeclarations.lossK, GlobalDeclarations.lossValveCv_Kv
+                Case GlobalDeclarations.lossModelEnum.lossModelKv_metric, GlobalDeclarations.lossModelEnum.lossModelSpecific
                     If CvKvFromTable = 0 Then
                         ' A characteristic source accepts zero but not a negative value. Any other
                         ' source needs a value above zero. For example, 0 with a characteristic
@@ -148,9 +148,9 @@ Partial Friend Class Valve
                         End If
                     End If
 
-                    ' Plain K adds nothing more here; only Cv/Kv adds a reference density entry.
-                    If LossType = GlobalDeclarations.lossK Then 'Kv only
-                    ElseIf LossType = GlobalDeclarations.lossValveCv_Kv Then
+                    ' Kv adds nothing more here; only Cv adds a reference density entry.
+                    If LossType = GlobalDeclarations.lossModelEnum.lossModelKv_metric Then 'Kv only
+                    ElseIf LossType = GlobalDeclarations.lossModelEnum.lossModelSpecific Then
                         mvarNumPropDefs = mvarNumPropDefs + 1
                         mvarPropDefString(mvarNumPropDefs) = "Reference Density"
                         Select Case RefDensityType
@@ -170,7 +170,7 @@ Partial Friend Class Valve
                         End Select '2nd RefDensityType
                     End If '1st LossType
 
-                Case GlobalDeclarations.lossKfromValveOpening
+                Case GlobalDeclarations.lossModelEnum.lossModelKConstant
                     ' A negative value fails the check only for a user source or when extended
                     ' results are not allowed, but it is always marked 0.
                     If mvarUserLossValue < 0.0! Then
@@ -183,14 +183,14 @@ Partial Friend Class Valve
                         mvarPropDefStatus(mvarNumPropDefs) = 1
                     End If
 
-                Case GlobalDeclarations.lossCurveFitK, GlobalDeclarations.lossCurveFitCv
+                Case GlobalDeclarations.lossModelEnum.lossModelPolynomial, GlobalDeclarations.lossModelEnum.lossModelCvPolynomial
 
                     CheckOK = False
                     ' Fitting by points needs the parent's raw data set to be found (index above
                     ' 0) with at least two points. Fitting by constants needs at least one nonzero
                     ' constant among the first NumCurveFitConsts. With NumCurveFitConsts = 0 the
                     ' loop never runs, so the entry fails.
-                    If CurveFitType = GlobalDeclarations.valveCurveFitPoints Then
+                    If CurveFitType = GlobalDeclarations.curvefittypeEnums.curvefittypeXYInterpolation Then
                         DataPtr = ComponentData.RawDataManager.GetDataSetIndex(Parent.RawDataFileName)
                         If DataPtr > 0 Then
                             If ComponentData.RawDataManager(DataPtr).NumDataPoints > 1 Then CheckOK = True
@@ -249,7 +249,7 @@ Partial Friend Class Valve
 
         End If
 
-        If mvarBaseAreaType = GlobalDeclarations.valveBaseAreaParMatch Or mvarBaseAreaType = GlobalDeclarations.valveBaseAreaCloseMatch Then
+        If mvarBaseAreaType = GlobalDeclarations.BaseAreaTypeEnum.baseareaUserArea Or mvarBaseAreaType = GlobalDeclarations.BaseAreaTypeEnum.baseareaUserDiameter Then
             mvarNumPropDefs = mvarNumPropDefs + 1
             mvarPropDefString(mvarNumPropDefs) = "Base Area"
             If (mvarBaseAreaValue <= 0.0! Or Not CommonStrings.UnitsExist((mvarBaseAreaUnits))) Then

@@ -12,6 +12,6 @@ Partial Class ViscosityModel
         VISCOS_BINGHAM
         VISCOS_MISSING
         VISCOS_HOMO_SCALEUP
-        VISCOS_HERSCHEL_BULKLEY
+        VISCOS_HERSCHEL_BULKLEY = 8 ' model number of chb and GetViscText
     End Enum
 End Class

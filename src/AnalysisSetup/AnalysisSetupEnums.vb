@@ -124,6 +124,50 @@ Friend Enum Section
 
     ThermalLink = 39%
 
+    ' Sections the form's Same As Parent handling names that have no page of their own here.
+    ' IsAnalysisSetupSectionValidForApp has no case for them, so the section loops skip them.
+    TransientControl = 40%
+
+    SolutionControl = 41%
+
+    FluidOptions = 42%
+
+    GasTransientControl = 43%
+
+    SolutionUtilities = 44%
+
+    Solver = 45%
+
+    GeneralScenarioData = 46%
+
+End Enum
+
+''' <summary>
+''' Fluid number passed as CopyLevel to Scenario.SetSysPropsSameAsParent_Arrow, where 0 copies the
+''' settings of every fluid.
+''' </summary>
+Friend Enum FluidNumberEnum
+
+    All = 0%
+
+End Enum
+
+''' <summary>
+''' CopyLevel passed to Scenario.SetTransientControlSameAsParent. Levels 1 to 5 there are the
+''' simulation duration fields (start, stop, time step, frequency, difference method and
+''' tolerances) and 0 copies them all. The other sections take the next free levels, which that
+''' routine does not copy.
+''' </summary>
+Friend Enum TransientSection
+
+    SimulationDuration = 0%
+
+    TransientSolverInitiation = 6%
+
+    Cavitation = 7%
+
+    TransientFriction = 8%
+
 End Enum
 
 #End Region ' AnalysisSetup Configuration Support Enumerators

@@ -1,0 +1,35 @@
+Partial Friend Class Output_Form
+
+    ''' <summary>
+    ''' Takes the output tabs off the form so the display routines can add them again for new
+    ''' output. Area 2 clears the pipe tabs (before the pipe results are set up), area 3 the
+    ''' junction tabs (before the junction results are set up) and 0 every area, including the
+    ''' summary tabs added to the general strip. The General and Warnings tabs of the designer
+    ''' always stay.
+    ''' </summary>
+    Friend Sub ClearFormOutputCtrls(ByVal OutputArea As Integer)
+        Dim TabIndex As Integer
+
+        If OutputArea = 0 Then
+            With TAB_GeneralOutput
+                For TabIndex = .TabPages.Count - 1 To 0 Step -1
+                    If .TabPages(TabIndex) IsNot TAB_General AndAlso .TabPages(TabIndex) IsNot TAB_Warnings Then
+                        .TabPages.RemoveAt(TabIndex)
+                    End If
+                Next TabIndex
+            End With
+            SummaryTopShow = 0
+        End If
+
+        If OutputArea = 0 Or OutputArea = 2 Then
+            TAB_PipeOutput.TabPages.Clear()
+            PipeTopShow = 0
+        End If
+
+        If OutputArea = 0 Or OutputArea = 3 Then
+            TAB_JunctionOutput.TabPages.Clear()
+            JctTopShow = 0
+        End If
+    End Sub
+
+End Class
