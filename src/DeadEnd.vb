@@ -114,7 +114,7 @@ Class DeadEnd
 					ChangeIntegerValue(ChangeCode, NewIntParam, ChangeOptVar, ChangeErrorStatus)
 					If ChangeErrorStatus = ChangeObjErrorEnum.chngerrNone Then
 						Select Case ChangeOptVar
-							' SizedOptimization is not among the accepted values, so it cannot be
+							' optlevelEnum.optlevelDiscrete is not among the accepted values, so it cannot be
 							' set through this call.
 							Case OptimizeFlags.NoOptimization, optlevelEnum.optlevelCostReportOnly, optlevelEnum.optlevelCostInObjective
 								OptimizeFlag = ChangeOptVar
@@ -280,7 +280,7 @@ Class DeadEnd
 		
 		Select Case ParamNum
 			Case jctdeadendlistItems.jctdeadendlistOptFlag
-				If mvarOptimizeFlag = SizedOptimization Then
+				If mvarOptimizeFlag = optlevelEnum.optlevelDiscrete Then
 					ClipSB.Append(vbTab & "Sized")
 				ElseIf mvarOptimizeFlag = optlevelEnum.optlevelCostInObjective Then 
 					ClipSB.Append(vbTab & "Cost in Sizing")
@@ -295,7 +295,7 @@ Class DeadEnd
 		' Any other ID leaves the result as Nothing.
 		Select Case ModelDataID
 			Case jctdeadendlistItems.jctdeadendlistOptFlag
-				If mvarOptimizeFlag = SizedOptimization Then
+				If mvarOptimizeFlag = optlevelEnum.optlevelDiscrete Then
 					GetMDParameterValue = "Sized"
 				ElseIf mvarOptimizeFlag = optlevelEnum.optlevelCostInObjective Then 
 					GetMDParameterValue = "Cost in Sizing"
@@ -503,7 +503,7 @@ Class DeadEnd
 					Else
 						JctTypePopUpStrings(i) = "Sizing Level= Cost Report Only"
 					End If
-				Case SizedOptimization
+				Case optlevelEnum.optlevelDiscrete
 					i = i + 1
 					Option1Array(i) = jctdeadendlistItems.jctdeadendlistOptFlag
 					JctTypePopUpStrings(i) = "Sizing Level= Sized"
@@ -742,7 +742,7 @@ Class DeadEnd
 					Else
 						OptimizeFlag = AddCheckBoxGridRow(GEGrid, "Sizing Level", "Cost Report Only", 0, jctdeadendlistItems.jctdeadendlistOptFlag, "", False, "")
 					End If
-				Case SizedOptimization
+				Case optlevelEnum.optlevelDiscrete
 					OptimizeFlag = AddCheckBoxGridRow(GEGrid, "Sizing Level", "Automated Size", 0, jctdeadendlistItems.jctdeadendlistOptFlag, "", False, "")
 				Case Else
 					OptimizeFlag = AddCheckBoxGridRow(GEGrid, "Sizing Level", "None", 0, jctdeadendlistItems.jctdeadendlistOptFlag, "", False, "")

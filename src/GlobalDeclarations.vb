@@ -4065,10 +4065,10 @@ Friend Module GlobalDeclarations
         equivLengthLossTypeValveSwingCheck = 2
         equivLengthLossTypeValveUser = 3
         equivLengthLossTypeValveMax = 2
-        ' Names the code uses for which no stored value is known: numbered after the last
-        ' member, so they match no value stored or compared elsewhere.
-        ELPUserValues = 4
-        equivLengthLossTypeValveCalculateFromPipeData = 5
+        ' The user type: both branches that name these keep the user-entered lengths, as the
+        ' code does for type 3 elsewhere (Valve.vb, Valve_Cls_A.vb).
+        ELPUserValues = 3
+        equivLengthLossTypeValveCalculateFromPipeData = 3
     End Enum
 
     Friend Enum eventEnum

@@ -363,12 +363,12 @@ Partial Friend Class HeatExchanger
 	''' </summary>
 	Private Function GetFlowUnitFamily() As Integer
 
-		If FlowType = flowEnum.Mass Then
-			GetFlowUnitFamily = UnitFamily.MassMS
-		ElseIf FlowType = flowEnum.StdVol Then
-			GetFlowUnitFamily = UnitFamily.MassFlowMS
-		ElseIf FlowType = flowEnum.MolarFlow Then
-			GetFlowUnitFamily = UnitFamily.MolarFlowMS
+		If FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VOLFLOW Then
+			GetFlowUnitFamily = VOLFLOWRATE_UNITS
+		ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_MASSFLOW Then
+			GetFlowUnitFamily = MASSFLOWRATE_UNITS
+		ElseIf FlowType = GlobalDeclarations.FlowTypeEnum.TYPE_VELOCITY Then
+			GetFlowUnitFamily = VELOCITY_UNITS
 		End If
 
 	End Function
@@ -377,9 +377,9 @@ Partial Friend Class HeatExchanger
 	''' </summary>
 	Private Function GetPressureUnitFamily() As Integer
 		If PressureType = pressureEnum.HeadLoss Then
-			GetPressureUnitFamily = UnitFamily.HeadMS
+			GetPressureUnitFamily = LENGTH_UNITS
 		Else
-			GetPressureUnitFamily = UnitFamily.PressureDPABS
+			GetPressureUnitFamily = PRESSURE_UNITS
 		End If
 	End Function
 

@@ -320,7 +320,7 @@ Partial Friend Class JunctionCommon
         Dim DAParameter As Integer = DesignAlertMgr.DesignAlertSet(DAIndex).DesignAlertParam(1).Parameter
         Dim UnitType As Integer
         Select Case DAObjType
-            Case objtypesEnum.objtypeJct : UnitType = JctOutputParams(DAParameter).UnitType
+            Case objtypesEnum.objtypeJct : UnitType = ComponentData.JctOutputParams(DAParameter).UnitType
             Case objtypesEnum.objtypePumpSummary : UnitType = PumpSumOutputParams(DAParameter).UnitType
             Case objtypesEnum.objtypeTankSummary : UnitType = TankSumOutputParams(DAParameter).UnitType
             Case objtypesEnum.objtypeValveSummary : UnitType = ValveSumOutputParams(DAParameter).UnitType

@@ -44,7 +44,7 @@ Partial Friend Class Pipe_Cls
                 If TagRegIndex = -1 Then
                     GetMDParameterValue = CStr(False)
                 Else
-                    GetMDParameterValue = CStr(PipeTagRegister.Item(TagRegIndex).isTagInScenario(pathway))
+                    GetMDParameterValue = CStr(PipeTagRegister.TagNode(TagRegIndex).isTagInScenario(pathway))
                 End If
 
             Case Model_Data_ID.cmdMDTagIsCBADDEDINCurrentScenario

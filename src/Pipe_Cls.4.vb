@@ -627,7 +627,7 @@ ErrorHandler:
                     Exit For
                 End If
                 'MOD 4.0.4.5 Bug 3781
-                If ComponentData.DatabaseObj(DBConIndex).IsDBFieldConnected(GlobalDeclarations.Cost_Basis_Field) = False And ComponentData.DatabaseObj(DBConIndex).IsDBFieldConnected(GlobalDeclarations.Cost_Per_Unit_Field) = False Then
+                If ComponentData.DatabaseObj(DBConIndex).IsDBFieldConnected(DatabaseObject.dbFieldTypes.dbFieldPipeMaterialCost) = False And ComponentData.DatabaseObj(DBConIndex).IsDBFieldConnected(DatabaseObject.dbFieldTypes.dbFieldAddLossCost) = False Then
                     If Not CheckOnly Then
                         RemoveCostDB(CostDBDesc)
                         MoreDBsToRemove = True

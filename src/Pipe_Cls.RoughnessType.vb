@@ -1,6 +1,9 @@
-' Roughness (friction model) type codes the solver compares with RoughnessTypeSelect. The numbers
-' are the stored codes (see the roughness text of SolveMod.33 and Pipe_Mod.GetRoughText):
-' 0 absolute roughness, 2 smooth, 4 user friction factor, 7 frictionless, 8 Weymouth, 9 Panhandle.
+' Roughness (friction model) type codes compared with RoughnessType / RoughnessTypeSelect. The
+' numbers are the stored codes (see the roughness text of SolveMod.33 and Pipe_Mod.GetRoughText):
+' 0 absolute roughness, 1 relative roughness, 2 smooth, 3 Hazen-Williams C, 4 user friction factor,
+' 5 and 6 fixed correlations, 7 frictionless, 8 Weymouth, 9 Panhandle, 10 constant resistance.
+' Inside Pipe_Cls this enum is the one RoughnessTypeEnum resolves to, so it also carries the
+' rt... names the class's own code uses.
 Partial Class Pipe_Cls
     Public Enum RoughnessTypeEnum
         ''' <summary>Absolute roughness, the type whose cached Colebrook constants are set up (RoughnessType.General).</summary>
@@ -15,5 +18,13 @@ Partial Class Pipe_Cls
         Hazen = 8
         ''' <summary>Panhandle (isothermal compressible transition).</summary>
         Isothermal = 9
+        rtABSOLUTE = 0
+        rtRELATIVE = 1
+        rtCHW = 3
+        rtFF = 4
+        rtASBESTOS = 5
+        rtGLASS = 6
+        rtFRICTIONLESS = 7
+        rtCONSTANT_RESISTANCE = 10
     End Enum
 End Class

@@ -356,17 +356,17 @@ Partial Friend Class Pipe_Form
                 Function()
                     ' The checks on the interface location box also report missing values in other
                     ' fields. Length is needed for every location type except
-                    ' ConstantPercentOrLength. Inner diameter is needed only for
-                    ' ConstantCrossSectionalArea. Both messages show on this box, not on the
+                    ' percent full. Inner diameter is needed only for
+                    ' volume. Both messages show on this box, not on the
                     ' length or diameter fields.
-                    If String.IsNullOrEmpty(TXT_Length.Text) And CMB_FillingDraining_InterfaceLocationType.RENVEVIAListSelectedValue() <> FillingDrainingInterfaceLocationType.ConstantPercentOrLength Then
+                    If String.IsNullOrEmpty(TXT_Length.Text) And CMB_FillingDraining_InterfaceLocationType.RENVEVIAListSelectedValue() <> fillingInterfaceTypeEnum.fillingInterfaceTypePercentFull Then
                         Return "Pipe length is required"
                     Else
                         Return Nothing
                     End If
                 End Function,
                  Function()
-                     If String.IsNullOrEmpty(TXT_InnerDiameter.Text) And CMB_FillingDraining_InterfaceLocationType.RENVEVIAListSelectedValue() = FillingDrainingInterfaceLocationType.ConstantCrossSectionalArea Then
+                     If String.IsNullOrEmpty(TXT_InnerDiameter.Text) And CMB_FillingDraining_InterfaceLocationType.RENVEVIAListSelectedValue() = fillingInterfaceTypeEnum.fillingInterfaceTypeVolume Then
                          Return "Pipe inner diameter is required"
                      Else
                          Return Nothing

@@ -541,11 +541,11 @@ Partial Friend Class Pipe_Form
             ' SelectedIndex >= 0 keeps the lookup from running with no restraint type selected.
             If CMB_RestraintType.SelectedIndex >= 0 And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH And OPT_Wavespeed_Calculated.Checked Then
                 Select Case CMB_RestraintType.RENVEVIAListSelectedValue
-                    Case Pipe.WavespeedMethod.a1OneEnd, Pipe.WavespeedMethod.a1MidLength, Pipe.WavespeedMethod.a1BothEnds
+                    Case pipeRestraintEnum.pipeRestraintTunnelUnlined, pipeRestraintEnum.pipeRestraintTunnelLined, pipeRestraintEnum.pipeRestraintBuriedPipe
                         TXT_RockSoilModRigidity.BackColor = WhiteBackground
-                    Case Pipe.WavespeedMethod.PrestressedConcrete_Lined
+                    Case pipeRestraintEnum.pipeRestraintBuriedPipeEstimated
                         TXT_WavespeedIncrease.BackColor = WhiteBackground
-                    Case Pipe.WavespeedMethod.PolyethyleneModulusEstimation_UserSpecified
+                    Case pipeRestraintEnum.pipeRestraintUserSpecified
                         TXT_C1.BackColor = WhiteBackground
                 End Select
             End If
@@ -627,7 +627,7 @@ Partial Friend Class Pipe_Form
         FluidChangeFlag = False
 
         'Save the current system settings and each pipe's settings if variable properties are in use
-        If ComponentData.SystemData.VariableProperties = SystemProperties.UseVariableProperties.FluidProperties Or ComponentData.SystemData.VariableProperties = SystemProperties.UseVariableProperties.BothFluidAndWallProperties Then
+        If ComponentData.SystemData.VariableProperties = VariablePropertiesEnum.PropertiesFunctionPT Or ComponentData.SystemData.VariableProperties = VariablePropertiesEnum.PropertiesFunctionH Then
 
             'Initialize the data
             InitialSystemData = Nothing

@@ -177,9 +177,9 @@ Partial Module SOLVMOD2
                 Select Case (.JctType)
                     Case GlobalDeclarations.TypeOfJctEnum.ePump    'compressor and fan
                         ' And binds tighter than Or, so this reads PumpType 1, or ControlType 1 in
-                        ' the SOL_NODE state.
+                        ' the flow control state.
                         If (.JPump.PumpType = 1) _
-                                Or (.JPump.ControlType = 1) And (Pump_Mod.PumpCtrlState(JctIndx) = GlobalDeclarations.PumpCtrlStateEnum.SOL_NODE) Then 'Compressor and relief arrangement when valve is closed
+                                Or (.JPump.ControlType = 1) And (Pump_Mod.PumpCtrlState(JctIndx) = SolveMod.PumpCtrlStateEnum.PumpCtrlStateFlow) Then 'Compressor and relief arrangement when valve is closed
                             ChangeFlag = True
                         End If
                     Case GlobalDeclarations.TypeOfJctEnum.eControlValve   'control valve
@@ -309,7 +309,7 @@ Partial Module SOLVMOD2
                                         'This leg should be known static pressure controlled
                                         If (SolverLegObj(i1).LegType >= SolverLegObject.legtypeEnum.legtypeKnownDirect) _
                                             And (Not JctIsPRV(JctIndex) And Not JctIsPSV(JctIndex) And
-                                                 Pump_Mod.PumpCtrlState(JctIndex) <= GlobalDeclarations.PumpCtrlStateEnum.SOL_NODE) Then
+                                                 Pump_Mod.PumpCtrlState(JctIndex) <= SolveMod.PumpCtrlStateEnum.PumpCtrlStateFlow) Then
 
                                             'Transfered mass flows in leg's positive direction, so take care sign as JctObj LegsAtJctSigned will use positive does not mean into the jct
                                             TotalFlowAtJct += SolverLegObj(i1).FlowLeg * Sign(JctObj(JctIndex).LegsAtJctSigned(LegAtJctIndx))
@@ -560,7 +560,7 @@ Partial Module SOLVMOD2
                                                 'Always translate a legs flow to its position in pipe direction
                                                 If (SolverLegObj(AnotherLegObj).LegType >= SolverLegObject.legtypeEnum.legtypeKnownDirect) _
                                                     And (Not SolverLegObj(AnotherLegObj).LegType = SolverLegObject.legtypeEnum.legtypeTopping) _
-                                                    And (Not JctIsPRV(AnotherJctIndex) And Not JctIsPSV(AnotherJctIndex) And Pump_Mod.PumpCtrlState(AnotherJctIndex) <= GlobalDeclarations.PumpCtrlStateEnum.SOL_NODE) Then
+                                                    And (Not JctIsPRV(AnotherJctIndex) And Not JctIsPSV(AnotherJctIndex) And Pump_Mod.PumpCtrlState(AnotherJctIndex) <= SolveMod.PumpCtrlStateEnum.PumpCtrlStateFlow) Then
                                                     totalFlowAtJct += SolverLegObj(AnotherLegObj).FlowLeg * Sign(JctObj(AnotherJctIndex).LegsAtJctSigned(AnotherJctLegIndx))
                                                 Else
                                                     flagCanBeSolved = 0

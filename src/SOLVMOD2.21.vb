@@ -83,7 +83,7 @@ Partial Module SOLVMOD2
 
             'Find direction of integration
             If (JctObj(.FirstJctIndex).OutputPressureStag + .dPAddLeg >= JctObj(.LastJctIndex).OutputPressureStag) _
-                            Or (.LegType >= SolverLegObject.LEG_TYPE_CONSTANT_FLOW_CONTROLLED_SPEED_PUMP And .FlowLeg > 0.0#) Then
+                            Or (.LegType >= SolverLegObject.legtypeEnum.legtypeSet And .FlowLeg > 0.0#) Then
                 'If the DPs are in agreement, use the current values to determine the direction
 
                 JX = .FirstJctIndex

@@ -492,7 +492,7 @@ Partial Module SOLVMOD2
                     UseSonicConditions = True
                 Case 21
                     ' Type 21 qualifies only when it is a control valve.
-                    If JctObj(JctIndex).JReliefValve.ValveType = ReliefValve.ValveTypeEnum.Control_Valve Then
+                    If JctObj(JctIndex).JReliefValve.ValveType = ValveTypeEnum.Control_Valve Then
                         UseSonicConditions = True
                     End If
             End Select
@@ -555,9 +555,9 @@ Partial Module SOLVMOD2
                 ' upstream pipe.
                 MolecularWeight_grams_mol = 1.9858532979618 / PipeObj(PipeIndex_Up).OutputRg(UpLocation) ' lbm/mol
 
-                ' Sonic needs both the leg status at or past SONIC_OCCURS_HERE and the upstream
+                ' Sonic needs both the leg status at or past CHOKED_REGULAR and the upstream
                 ' pipe marked as regular choked.
-                Dim SonicConditions As Boolean = (SolverLegObj(PipeObj(PipeIndex_Up).PipeInWhichLeg).ChokeStatus >= Leg.ChokeStatusParams.SONIC_OCCURS_HERE AndAlso PipeObj(PipeIndex_Up).ChokeStatus = ChokeParams.CHOKED_REGULAR)
+                Dim SonicConditions As Boolean = (SolverLegObj(PipeObj(PipeIndex_Up).PipeInWhichLeg).ChokeStatus >= ChokeParams.CHOKED_REGULAR AndAlso PipeObj(PipeIndex_Up).ChokeStatus = ChokeParams.CHOKED_REGULAR)
 
                 If JctObj(JctIndex).JctType = 9 Then
                     Call CheckSonicChokingControlValve(JctIndex, SonicConditions)

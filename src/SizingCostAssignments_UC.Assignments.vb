@@ -40,7 +40,6 @@ Partial Class SizingCostAssignments_UC
         SetupEditSizeCostMenus()
         For Each Item As Tuple(Of Button, ToolStripMenuItem) In {Tuple.Create(BTN_AlwaysInclude, mAutoAlwaysInclude), Tuple.Create(BTN_SizeChanges, mAutoSizeChanges),
                                                                   Tuple.Create(BTN_IncludeNoSize, mDoNotSizeInclude), Tuple.Create(BTN_NoInclude, mDoNotSizeNotInclude)}
-            Item.Item1.Text = "Move Here"
             ToolTip1.SetToolTip(Item.Item1, Item.Item2.Text)
         Next
         If OptimizationData.PanelLockStatus(1) Then

@@ -500,17 +500,17 @@ Partial Module SolveMod
 
         ' The first output in use sets the units: junction stagnation pressure, then pipe dP, then
         ' pipe friction dP. Preferred pressure units apply only if none of these is used.
-        If IsJctOutputParameterUsed(JctOutputParams.Pstag) = -1 Then
+        If IsJctOutputParameterUsed(JunctionCommon.JctOutputParams.Pstag) = -1 Then
             objType = ComponentData.objtypesEnum.objtypeJct
-            pOrJ = JctOutputParams.Pstag
+            pOrJ = JunctionCommon.JctOutputParams.Pstag
             GetDPUnits = GetOutputUnitsForType(objType, pOrJ)
-        ElseIf IsPipeOutputParameterUsed(PipeOutputParams.dP) = -1 Then
+        ElseIf IsPipeOutputParameterUsed(Pipe_Cls.PipeOutputParams.dP) = -1 Then
             objType = ComponentData.objtypesEnum.objtypePipe
-            pOrJ = PipeOutputParams.dP
+            pOrJ = Pipe_Cls.PipeOutputParams.dP
             GetDPUnits = GetOutputUnitsForType(objType, pOrJ)
-        ElseIf IsPipeOutputParameterUsed(PipeOutputParams.dPFrict) = -1 Then
+        ElseIf IsPipeOutputParameterUsed(Pipe_Cls.PipeOutputParams.dPFrict) = -1 Then
             objType = ComponentData.objtypesEnum.objtypePipe
-            pOrJ = PipeOutputParams.dPFrict
+            pOrJ = Pipe_Cls.PipeOutputParams.dPFrict
             GetDPUnits = GetOutputUnitsForType(objType, pOrJ)
         Else
             GetDPUnits = ParameterData.PreferredUnits(UnitFamilyEnum.PressureUnitType)

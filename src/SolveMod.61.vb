@@ -507,7 +507,7 @@ Partial Module SolveMod
                     changed = False
                     If JctObj(JctIndex).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange Or JctObj(JctIndex).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.SyncArrange Then
                         ' Tees using equivalent-length losses are not checked for orientation.
-                        If Not JctObj(JctIndex).JTeeWye.LossType = JctTeeWye.KQLossTypeENUM.EquivLength Then
+                        If Not JctObj(JctIndex).JTeeWye.LossType = TeeWye.LossTypeEnum.CorrectionFactor Then
                             ' Index 0 is unused, and entries 1 to 3 hold the tee's pipe numbers.
                             pipeNums = New List(Of Integer)(New Integer() {0, 0, 0, 0})
                             success = False

@@ -36,7 +36,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const COMPLEXITY_ENTERPRISE As Integer = 0
 
     ' First used in Bend.vb.
-    Friend Const roughnessTypeScaleOnly As Integer = 0
+    Friend Const roughnessTypeScaleOnly As Integer = 3 ' not a guess: Hazen-Williams, the roughness type whose C the fitting tables take (Valve_Cls_A.vb, Valve.10.vb)
     Friend Const elbowlosstype3KDarbySpecify As Integer = 1
 
     ' First used in AssignedPressure.vb.
@@ -627,11 +627,12 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const SpecialConditionRemoved As Integer = 13
     Friend Const SpecialConditionForced As Integer = 14
 
-    ' First used in Pipe_Cls.30.vb.
-    Friend Const iGATECLOSED As Integer = 0
+    ' First used in Pipe_Cls.30.vb. Not guesses: slots of PipeEquivLengthTableQuantities(0 To 7),
+    ' elbows 1 to 3, tee 4, valves 5 to 7 (Pipe_Cls.30.vb, Pipe_Mod.vb).
+    Friend Const iGATECLOSED As Integer = 7
     Friend Const iELBOW90D1 As Integer = 1
-    Friend Const iELBOW45 As Integer = 2
-    Friend Const iELBOW90D2 As Integer = 3
+    Friend Const iELBOW45 As Integer = 3
+    Friend Const iELBOW90D2 As Integer = 2
     Friend Const iTEE As Integer = 4
     Friend Const iGATEOPEN As Integer = 5
     Friend Const iGATEPARTCLSD As Integer = 6

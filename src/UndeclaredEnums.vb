@@ -1647,7 +1647,7 @@ End Enum
 
 ''' <summary>Used in Output_Mod.5.vb.</summary>
 Public Enum PipeInternalParamID
-    SegmentLength
+    SegmentLength = 1 ' internal columns run 1 to 33 (Output_Mod.SetPipeInternalOutputs; literal IDs 17 to 33 follow these)
     Jm
     ReynoldsNoWall
     ReynoldsLam
@@ -3488,6 +3488,9 @@ Public Enum ValveTypeEnum
     BackPressureRelief
     ValveTypeClosed
     ValveTypeRestricted
+    ' Relief valves store types 1 internal, 2 at exit and 3 inline exit; none is a control valve,
+    ' so this takes the next free number and matches none of them.
+    Control_Valve = 4
 End Enum
 
 ''' <summary>Used in ReliefValve.12.vb.</summary>
@@ -5684,8 +5687,9 @@ Public Enum OpTypeEnum
 End Enum
 
 ''' <summary>Used in Start_Form.vb.</summary>
+''' NumberOfComponentTypes is indexed by junction type number (JunctionTypeEnum), up to RuptureDisk (46).
 Public Enum NumComponentsEnum
-    NumComponentTypes
+    NumComponentTypes = 47
 End Enum
 
 ''' <summary>Used in CurveFit_Form.17.vb.</summary>
@@ -6106,10 +6110,10 @@ Public Enum roughnessTypeEnum
     rtASBESTOS
     rtGLASS
     rtCONSTANT_RESISTANCE
-    Roughness_Table
-    roughnessTypeADIP
-    UserEquivSandRough
-    UserFriction
+    Roughness_Table = 3 ' Hazen-Williams: the fitting tables take the pipe's C where RoughnessType is 3 (Valve_Cls_A.vb, Valve.10.vb)
+    roughnessTypeADIP = 3
+    UserEquivSandRough = 10
+    UserFriction = 11
 End Enum
 
 ''' <summary>Used in Optimization_Mod.7.vb, SolveMod.78.vb, SolveMod.84.vb.</summary>
