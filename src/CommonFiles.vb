@@ -518,8 +518,9 @@ ErrorHandler:
 
         ' The scan starts one before the last character, so a trailing "\" or ":" stays in the
         ' name. "C:\Data\" gives "Data\", "D:Model.chm" gives "Model.chm" and "C:" gives "C:".
+        ' The system's own separator (a path the system hands back) splits as "\" does.
         For i = PathLen - 2 To 0 Step -1
-            If FullPath.Substring(i, 1) = "\" Or FullPath.Substring(i, 1) = ":" Then
+            If FullPath.Substring(i, 1) = "\" Or FullPath.Substring(i, 1) = ":" Or FullPath.Substring(i, 1) = IO.Path.DirectorySeparatorChar Then
                 LastSlashPos = i
                 Exit For
             End If

@@ -220,7 +220,7 @@ ErrHandler:
         Next
 
         ' IDs the junction input routine (SolveMod.GetJctInputVars) reads from the model data.
-        For Each InputID As Integer In New Integer() {37, 38, 39, 40, 41, 68}
+        For Each InputID As Integer In New Integer() {37, 38, 39, 40, 41, 43, 68}
             Table(InputID).InputType = True
         Next
     End Sub

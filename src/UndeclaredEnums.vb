@@ -5873,9 +5873,11 @@ Public Enum EDataType
 End Enum
 
 ''' <summary>Used in Encryption.vb.</summary>
+''' Passed to CommonFiles.BuildFilePath as its root type: the program's own folder, then the
+''' common application settings folder.
 Public Enum EAppCompon
-    SitePath_MS
-    LicensePath
+    SitePath_MS = 1
+    LicensePath = 10
 End Enum
 
 ''' <summary>Used in SolutionProgress_Form.vb.</summary>

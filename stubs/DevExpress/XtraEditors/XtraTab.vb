@@ -199,6 +199,15 @@ Namespace DevExpress.XtraTab
             ApplyHeaderImage()
         End Sub
 
+        ''' <summary>
+        ''' Moving pages in and out of the underlying tab list while the control sorts its pages is
+        ''' bookkeeping, not the page being shown or hidden, so no VisibleChanged is raised then.
+        ''' </summary>
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            If _tabControl IsNot Nothing AndAlso _tabControl.Syncing Then Return
+            MyBase.OnVisibleChanged(e)
+        End Sub
+
         ''' <summary>False takes the page's header out of the control; the page stays in TabPages.</summary>
         Public Property PageVisible As Boolean
             Get
