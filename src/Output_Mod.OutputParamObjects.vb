@@ -39,6 +39,31 @@ Partial Module Output_Mod
         PipeSpecialParams = NewOutputParamTable(5, objtypesEnum.objtypePipe)
         JctSpecialParams = NewOutputParamTable(3, objtypesEnum.objtypeJct)
 
+        ' The catalogue is built from the main window's analysis type the first time the
+        ' AFTAPIParameters module is used. At start-up the tables are made before the main window
+        ' exists, so there they are filled once the program is idle with its main window made.
+        If FORMMDI Is Nothing Then
+            AddHandler System.Windows.Forms.Application.Idle, AddressOf FillOutputParamTablesWhenMainWindowExists
+        Else
+            FillOutputParamTablesFromCatalogue()
+        End If
+        Exit Sub
+ErrHandler:
+        HandleError(True, "SetUpOutputParamObjects", Err.Number, Err.Description, "Output_Mod")
+    End Sub
+
+    Private Sub FillOutputParamTablesWhenMainWindowExists(sender As Object, e As EventArgs)
+        If FORMMDI Is Nothing Then Exit Sub
+        RemoveHandler System.Windows.Forms.Application.Idle, AddressOf FillOutputParamTablesWhenMainWindowExists
+        FillOutputParamTablesFromCatalogue()
+    End Sub
+
+    ''' <summary>Fills the tables SetUpOutputParamObjects made from the parameter catalogue.</summary>
+    Private Sub FillOutputParamTablesFromCatalogue()
+        If EXE_Mode Then
+            On Error GoTo ErrHandler
+        End If
+
         ' Pipe table. Apps 1 and 6 number the pipe transient table like the pipe table (the name
         ' is 114 there, see IsNameParam); the other apps use the transient catalogue (name 27).
         FillPipeOutputParams(PipeOutputParams)
@@ -91,7 +116,7 @@ Partial Module Output_Mod
 
         Exit Sub
 ErrHandler:
-        HandleError(True, "SetUpOutputParamObjects", Err.Number, Err.Description, "Output_Mod")
+        HandleError(True, "FillOutputParamTablesFromCatalogue", Err.Number, Err.Description, "Output_Mod")
     End Sub
 
     ''' <summary>

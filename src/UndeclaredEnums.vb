@@ -7056,8 +7056,9 @@ Public Enum InsulationDataSource
 End Enum
 
 ''' <summary>Used in Start_Form.vb.</summary>
+''' Used as a PathObj index: slot 9 is the Chempak data path (FileIO_Mod.SetupGlobalPaths).
 Public Enum InstallLevelEnum
-    InstallForChempakData
+    InstallForChempakData = 9
 End Enum
 
 ''' <summary>Used in ComponentData.8.vb.</summary>
