@@ -6,7 +6,7 @@ Partial Class AreaChange_Form
 
     'Store the Model Saved Flag state at beginning of window load, so that
     'if we cancel the window, we can restore the correct state
-    Private ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
+    Public ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Sub New()

@@ -3,7 +3,7 @@ Partial Class AssignedFlow_Form
 
     Private tt As New System.Windows.Forms.ToolTip()
     Private IsLoading As Boolean = False
-    Private ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
+    Public ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
     Private LoadingUnits As Boolean = False
     Private TTController As New DevExpress.Utils.ToolTipController()
 

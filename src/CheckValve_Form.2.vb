@@ -10,7 +10,7 @@ Partial Class CheckValve_Form
     ''' Field initializers run when the instance is created, so this holds the global saved flag as
     ''' it stood then; later changes to the global flag do not update it.
     ''' </summary>
-    Private ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
+    Public ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
 
     Public TTController As New DevExpress.Utils.ToolTipController
 

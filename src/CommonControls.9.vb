@@ -713,7 +713,9 @@ Partial Module CommonControls
             Dim list As System.ComponentModel.EventHandlerList = DirectCast(ei.GetValue(ctrl, Nothing), System.ComponentModel.EventHandlerList)
             ' The private "head" field is the first node of that list's linked chain. Each
             ' node has "handler", "key" and "next" fields, which are read below by reflection.
-            Dim listFI As System.Reflection.FieldInfo = list.GetType.GetField("head", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            ' Mono names these fields with a leading underscore (_head, _handler, _key, _next).
+            Dim Pre As String = If(list.GetType.GetField("head", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) Is Nothing, "_", "")
+            Dim listFI As System.Reflection.FieldInfo = list.GetType.GetField(Pre & "head", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
             Dim eventDict As New System.Collections.Generic.Dictionary(Of Object, System.Delegate())
 
             'get the first node in the list
@@ -721,9 +723,9 @@ Partial Module CommonControls
             ' A control with no handlers attached has no head node, so nothing is removed.
             If entry IsNot Nothing Then
                 Dim node As Type = entry.GetType
-                Dim handlerFI As System.Reflection.FieldInfo = node.GetField("handler", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                Dim keyFI As System.Reflection.FieldInfo = node.GetField("key", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                Dim nextFI As System.Reflection.FieldInfo = node.GetField("next", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                Dim handlerFI As System.Reflection.FieldInfo = node.GetField(Pre & "handler", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                Dim keyFI As System.Reflection.FieldInfo = node.GetField(Pre & "key", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                Dim nextFI As System.Reflection.FieldInfo = node.GetField(Pre & "next", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                 'help fill the list to account for multiple entries for the same event type
                 HelpAddEntry(eventDict, entry, handlerFI, keyFI, nextFI)
 

@@ -478,7 +478,7 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in RefProp.vb.</summary>
     Public Enum PathTypes
-        RefpropFluidsPath
+        RefpropFluidsPath = 19 ' PathObj(19), set up in FileIO_Mod.7.vb
     End Enum
     ''' <summary>Used in Pump.5.vb.</summary>
     Public Enum PeclConfigTypeEnum

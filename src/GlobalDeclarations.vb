@@ -2847,9 +2847,10 @@ Friend Module GlobalDeclarations
         multiscenerrorXTSFrequency = 3
         multiscenerrorXTSStartTime = 4
         multiscenerrorXTSDeltaTime = 5
+        ' "No error" is the same value as multiscenerrorNone (the Excel export compares with it).
+        multiscenerrorNoError = 0
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
-        multiscenerrorNoError = 6
         multiscenerrorFileCloseError = 7
         multiscenerrorFileExistError = 8
         multiscenerrorFileOpenError = 9

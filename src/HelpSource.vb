@@ -470,8 +470,9 @@ Module HelpSource
                 Next
 
             Else
-                'The XML was not loaded, so every entry gets the default values.
-                For Each x As HelpEnum In [Enum].GetValues(GetType(HelpEnum))
+                'The XML was not loaded, so every entry gets the default values. None and NoHelp
+                ' share one value, so each value is taken once.
+                For Each x As HelpEnum In [Enum].GetValues(GetType(HelpEnum)).Cast(Of HelpEnum).Distinct()
                     ' These items keep the fallback URL set by the QuateBexItem constructor. Both
                     ' PDF paths stay Nothing.
                     Dim newItem As New QuateBexItem(Me, x)

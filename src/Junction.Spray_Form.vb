@@ -18,7 +18,7 @@ Partial Friend Class Spray_Form
     ''' This initializer runs when the form is constructed, so it holds the saved flag as it was
     ''' at open, not at close.
     ''' </summary>
-    Private ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
+    Public ModelSavedStateAfterClose As ModelSaveFlagEnum = GlobalDeclarations.ModelSavedFlag
     Private TTController As New DevExpress.Utils.ToolTipController
 
     <System.Diagnostics.DebuggerNonUserCode()>

@@ -3,8 +3,9 @@ Partial Friend Class JunctionCommon
     ''' <summary>
     ''' Makes this junction the given type (numbered as JunctionTypeEnum): the object of the old
     ''' type is released, one of the new type is created and initialised, and it hands back its
-    ''' maximum number of pipes and its starting special condition. The pipe arrays are sized to
-    ''' that maximum. A number that names no junction type leaves the junction without a type.
+    ''' name (the junction's name), maximum number of pipes and its starting special condition; the junction's data takes that
+    ''' type's data version. The pipe arrays are sized to that maximum. A number that names no
+    ''' junction type leaves the junction without a type.
     ''' </summary>
     Public Sub InitializeJctType(ByVal NewJctType As Integer)
         If EXE_Mode Then On Error Resume Next
@@ -84,6 +85,8 @@ Partial Friend Class JunctionCommon
 
         JctType = NewJctType
         mvarInternalType.InitializeJctType(TypeName, mvarMaxNumPipes, SpcCond)
+        mvarName = TypeName
+        JctDataVersion = mvarInternalType.JctTypeVerNum()
         mvarSpecialCondition = SpcCond
 
         ReDim mvarPipeNumber(mvarMaxNumPipes)

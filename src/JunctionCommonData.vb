@@ -108,7 +108,7 @@ Partial Friend Class JunctionCommon
     Public Property WSLabelFontItalic As Integer
     Public Property WSLabelFontBold As Integer
     Public Property WSLabelFontSize As Single
-    Public Property WSLabelFontname As String
+    Public Property WSLabelFontname As String = ""
 #End Region
 
 #Region "Input / Output Cost Data Variables"

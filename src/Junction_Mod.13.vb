@@ -9,13 +9,12 @@ Partial Module Junction_Mod
     ''' Equal percentage has no entry here; it is computed from Rangeability instead. Only the five
     ''' tabled profiles may be looked up in this dictionary.
     ''' </summary>
-    Friend PreDefinedCVVsOpenPctValuesList As Dictionary(Of OpenPctProfileEnum, OpenPctProfilesValues)
+    Friend PreDefinedCVVsOpenPctValuesList As New Dictionary(Of OpenPctProfileEnum, OpenPctProfilesValues)
     Public Sub PredefinedCVVsOpenPctValuesLoad()
         ' The structure is a value type, so each Add stores a copy. Reusing dummy and overwriting
         ' its fields for the next valve leaves earlier entries unchanged.
         Dim dummy As OpenPctProfilesValues
-        ' This only checks Count, so the dictionary must already exist before the first call. A
-        ' second call does not add duplicate keys.
+        ' Only the first call fills the list; a second call does not add duplicate keys.
         If PreDefinedCVVsOpenPctValuesList.Count > 0 Then Return
         With dummy
             .Name = "Quick Opening"

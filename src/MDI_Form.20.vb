@@ -311,6 +311,7 @@ Partial Friend Class MDI_Form
         FORMWorkspace.ToolboxPipe.ToolTipText = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe Drawing Tool")
         ' Toolbox images are indexed by junction type number from 1 to 29. Only types valid for
         ' this application get a new tooltip; the rest keep the one they had.
+        If Not FORMWorkspace.ToolboxInitialized Then FORMWorkspace.initializeToolbox()
         For i As Integer = 1 To 29
             If IsJctTypeValidForApp(i) Then
                 FORMWorkspace.IMG_Toolbox(i).ToolTipText = LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_TYPE, JunctionTypeText(i))

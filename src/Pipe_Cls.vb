@@ -246,7 +246,7 @@ Partial Friend Class Pipe_Cls
     Friend Property WSLabelFontItalic() As Integer
     Friend Property WSLabelFontBold() As Integer
     Friend Property WSLabelFontSize() As Single
-    Friend Property WSLabelFontname() As String
+    Friend Property WSLabelFontname() As String = ""
 
     ' Optimize
     Private mvarOptimizeFlag As Integer

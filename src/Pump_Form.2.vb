@@ -10,7 +10,7 @@ Partial Friend Class Pump_Form
 	''' Field initializers run when the form is constructed, so this holds ModelSavedFlag as it was
 	''' when the form was created, not when the form closes.
 	''' </summary>
-	Dim ModelSavedStateAfterClose As ModelSaveFlagEnum = ModelSavedFlag
+	Public ModelSavedStateAfterClose As ModelSaveFlagEnum = ModelSavedFlag
 
 #Region "4Q Declarations"
 

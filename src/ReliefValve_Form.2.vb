@@ -8,7 +8,7 @@ Partial Friend Class ReliefValve_Form
     ''' The field initializer runs when the form is constructed, so this holds ModelSavedFlag as it
     ''' was at that moment, not its value when the form closes.
     ''' </summary>
-    Dim ModelSavedStateAfterClose As ModelSaveFlagEnum = ModelSavedFlag
+    Public ModelSavedStateAfterClose As ModelSaveFlagEnum = ModelSavedFlag
     Dim SetProfileDefaultSettings As Boolean = True ' used to determine if initial profiles need to be setup with default values
 
     ''' <summary>

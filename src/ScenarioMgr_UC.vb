@@ -1349,10 +1349,12 @@ Friend Class ScenarioMgr_UC
             If lScenarioIndex > 0 Then
 
 
+                ' A colour is set only when it changes: setting a node's colour redraws the tree, so
+                ' setting it on every draw would draw the tree again without end.
                 If ScenarioMgr.Scenario(lScenarioIndex).DoesOutFileExist Then
-                    e.Node.ForeColor = focusColor
+                    If e.Node.ForeColor <> focusColor Then e.Node.ForeColor = focusColor
                 Else
-                    e.Node.ForeColor = SystemColors.ControlText
+                    If e.Node.ForeColor <> SystemColors.ControlText Then e.Node.ForeColor = SystemColors.ControlText
                 End If
 
             End If

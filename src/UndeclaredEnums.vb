@@ -1789,10 +1789,10 @@ Public Enum eGridHeatTransferCol
     HTArea = 5
 End Enum
 
-''' <summary>Used in ScenarioManager.6.vb.</summary>
+''' <summary>Used in ScenarioManager.6.vb. OpenBuildFile reads 0 from ReadAllScenarios as success.</summary>
 Public Enum appErrorCodes
-    appErrOpeningProjectFile
-    appSuccess
+    appErrOpeningProjectFile = -1
+    appSuccess = 0
 End Enum
 
 ''' <summary>Used in Spray.9.vb.</summary>
@@ -1994,9 +1994,9 @@ Public Enum eFracTransientModel
     eDistributedVCT
 End Enum
 
-''' <summary>Used in Dialog_Mod.6.vb.</summary>
+''' <summary>Used in Dialog_Mod.6.vb. Iter is the last toolbox tool (ToolboxData runs 1 to 29).</summary>
 Public Enum UserFriendlyTypeEnum
-    Iter
+    Iter = 29
 End Enum
 
 ''' <summary>Used in DBManage_Material_Form.3.vb.</summary>
@@ -5687,9 +5687,10 @@ Public Enum OpTypeEnum
 End Enum
 
 ''' <summary>Used in Start_Form.vb.</summary>
-''' NumberOfComponentTypes is indexed by junction type number (JunctionTypeEnum), up to RuptureDisk (46).
+''' NumberOfComponentTypes is indexed by junction type number (JunctionTypeEnum), up to RuptureDisk (46), and by
+''' the valve summary's objtypeSSValvHeadLoss, objtypePrincipalFlowCV and objtypeSSValvOrifice (95 to 97).
 Public Enum NumComponentsEnum
-    NumComponentTypes = 47
+    NumComponentTypes = 98
 End Enum
 
 ''' <summary>Used in CurveFit_Form.17.vb.</summary>

@@ -32,7 +32,7 @@ Partial Friend Class Valve_Form
     ''' Set once from ModelSavedFlag when the form instance is built, so it keeps the saved state
     ''' from that moment and does not follow later changes to the flag.
     ''' </summary>
-    Private ModelSavedStateAfterClose As ModelSaveFlagEnum = ModelSavedFlag
+    Public ModelSavedStateAfterClose As ModelSaveFlagEnum = ModelSavedFlag
     Private GenericValveDict As Dictionary(Of String, List(Of Tuple(Of String, Integer))) = New Dictionary(Of String, List(Of Tuple(Of String, Integer)))
 
     ''' <summary>

@@ -629,8 +629,8 @@ Partial Module Workspace_Mod
         ReDim GlobalDeclarations.PipeObj(1)
         GlobalDeclarations.MaxPipeIndex = 0
         ComponentData.DestroyAllJctObjs()
-        ' Gives 30 fresh elements, indices 0 to 29.
-        ReDim ComponentData.NumberOfComponentTypes(29)
+        ' Fresh elements for every type number the counts are read with, as at start-up.
+        ReDim ComponentData.NumberOfComponentTypes(CInt(NumComponentsEnum.NumComponentTypes) - 1)
         ' The tag registers may be Nothing here, hence the checks.
         If Not ComponentData.PipeTagRegister Is Nothing Then ComponentData.PipeTagRegister.ClearTagIndexMap()
         If Not ComponentData.JctTagRegister Is Nothing Then ComponentData.JctTagRegister.ClearTagIndexMap()

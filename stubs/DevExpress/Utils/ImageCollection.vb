@@ -14,7 +14,9 @@ Namespace DevExpress.Utils
 
         Default Public Property Item(index As Integer) As Image
             Get
-                Return _images(index)
+                ' The designers' image streams are not in the source (their .resx entries are absent),
+                ' so an index past the images stands for a missing picture, as the blank placeholders do.
+                Return If(index >= 0 AndAlso index < _images.Count, _images(index), Nothing)
             End Get
             Set(value As Image)
                 _images(index) = value

@@ -120,18 +120,18 @@ Namespace DevExpress.XtraCharts
             Return (ToDouble(MinValue), ToDouble(MaxValue))
         End Function
 
-        ''' <summary>The low end of the data (Nothing while the axis has no data).</summary>
+        ''' <summary>The low end of the data (0 while the axis has no data: an empty axis spans 0 to 1, as it is drawn).</summary>
         Private Function ActualMin() As Object
             If Axis Is Nothing Then Return Nothing
             Dim v = Axis.DataLimits(Me).Min
-            If Double.IsNaN(v) Then Return Nothing
+            If Double.IsNaN(v) Then Return 0.0
             Return v
         End Function
 
         Private Function ActualMax() As Object
             If Axis Is Nothing Then Return Nothing
             Dim v = Axis.DataLimits(Me).Max
-            If Double.IsNaN(v) Then Return Nothing
+            If Double.IsNaN(v) Then Return 1.0
             Return v
         End Function
 

@@ -1194,9 +1194,9 @@ Namespace DevExpress.XtraEditors
             _syncing = True
             Try
                 Dim min As Integer = _properties.Minimum, max As Integer = Math.Max(_properties.Minimum, _properties.Maximum)
+                SetRange(min, max)
                 If MyBase.Value < min Then MyBase.Value = min
                 If MyBase.Value > max Then MyBase.Value = max
-                SetRange(min, max)
                 MyBase.SmallChange = Math.Max(0, _properties.SmallChange)
                 MyBase.LargeChange = Math.Max(0, _properties.LargeChange)
                 MyBase.TickFrequency = Math.Max(1, _properties.TickFrequency)

@@ -271,7 +271,8 @@ Namespace DevExpress.XtraTab
             ElseIf _imageIndex >= 0 Then
                 MyBase.ImageIndex = _imageIndex
             Else
-                MyBase.ImageKey = Nothing
+                ' Mono's TabPage looks the key up in its tab control's ImageList, which may be unset.
+                If Parent Is Nothing OrElse TryCast(Parent, TabControl)?.ImageList IsNot Nothing Then MyBase.ImageKey = Nothing
                 MyBase.ImageIndex = -1
             End If
         End Sub

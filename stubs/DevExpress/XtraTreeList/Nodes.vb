@@ -445,6 +445,8 @@ Namespace DevExpress.XtraTreeList.Nodes
             For Each n As TreeListNode In old
                 _tree?.OnNodeRemoved(n)
             Next
+            ' Clearing the tree's top level clears the tree, as ClearNodes does: node Ids start again at 0.
+            If _parent Is Nothing AndAlso _tree IsNot Nothing Then _tree._nextId = 0
         End Sub
 
         ''' <summary>Moves a node of this collection to another position.</summary>

@@ -66,7 +66,7 @@ Namespace DevExpress.XtraTreeList
         Private Const IndentWidth As Integer = 18
         Private Const CheckSize As Integer = 14
 
-        Private _nextId As Integer
+        Friend _nextId As Integer
         Private _updateCount As Integer
         Private _initCount As Integer
         Private _sortCount As Integer

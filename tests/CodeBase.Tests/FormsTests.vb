@@ -1,0 +1,211 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' The property and tool forms, opened the way the program opens them (behind the licence check):
+''' junction forms through ShowJctSpecForm on junctions added by the workspace's own routines, the
+''' other forms through the menu routine or the start-up step that creates them.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class FormsTests
+
+    ''' <summary>A form type no routine shows.</summary>
+    Private Class NoForm
+        Inherits Form
+    End Class
+
+    ''' <summary>What happened while a modal form opened by the program was up.</summary>
+    Private Class DialogWatch
+        Public Shown As New List(Of Form)
+        Public Messages As New List(Of String)
+        Public InspectError As Exception
+    End Class
+
+    ''' <summary>
+    ''' Runs Opener (which shows a modal form of type T); when that form is shown, Inspect runs on
+    ''' it and the form is cancelled. Message boxes that appear meanwhile are recorded and closed.
+    ''' </summary>
+    Private Function WhileShown(Of T As Form)(ByVal Opener As Action, Optional ByVal Inspect As Action(Of T) = Nothing) As DialogWatch
+        Dim Watch As New DialogWatch
+        Dim Ticks As Integer = 0
+        Dim Tmr As New Timer With {.Interval = 150}
+        AddHandler Tmr.Tick, Sub()
+                                 Ticks += 1
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If Not f.Visible Then Continue For
+                                     If f.GetType().Name = "MessageBoxForm" Then
+                                         Watch.Messages.Add(MessageText(f))
+                                         f.DialogResult = DialogResult.Cancel
+                                         f.Close()
+                                     ElseIf TypeOf f Is T AndAlso Not Watch.Shown.Contains(f) Then
+                                         Watch.Shown.Add(f)
+                                         Try
+                                             If Inspect IsNot Nothing Then Inspect(CType(f, T))
+                                         Catch ex As Exception
+                                             Watch.InspectError = ex
+                                         End Try
+                                         If f.Visible AndAlso f.DialogResult = DialogResult.None Then f.DialogResult = DialogResult.Cancel
+                                     ElseIf Ticks > 100 AndAlso f.Modal Then
+                                         f.DialogResult = DialogResult.Cancel
+                                     End If
+                                 Next
+                             End Sub
+        Tmr.Start()
+        Try
+            Opener()
+        Finally
+            Tmr.Stop()
+            Tmr.Dispose()
+        End Try
+        If Watch.InspectError IsNot Nothing Then Throw New Exception("While " & GetType(T).Name & " was shown: " & Watch.InspectError.ToString())
+        Return Watch
+    End Function
+
+    Private Shared Function MessageText(ByVal f As Form) As String
+        Dim Parts As New List(Of String)
+        For Each fi In f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If fi.FieldType Is GetType(String) AndAlso fi.GetValue(f) IsNot Nothing Then Parts.Add(CStr(fi.GetValue(f)))
+        Next
+        Return f.Text & ": " & String.Join(" | ", Parts)
+    End Function
+
+    Private mSavedFlag As ModelSaveFlagEnum
+
+    ''' <summary>The junctions these tests add are not left in the model for later tests.</summary>
+    <SetUp>
+    Public Sub KeepSavedState()
+        mSavedFlag = ModelSavedFlag
+    End Sub
+
+    <TearDown>
+    Public Sub RestoreSavedState()
+        ModelSavedFlag = mSavedFlag
+        ' File > New, as the menu runs it, leaves an empty model for the tests that follow.
+        If MaxJctIndex > 0 Then WhileShown(Of NoForm)(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
+    ''' <summary>Adds a junction of the type where the workspace's drop adds one.</summary>
+    Private Function AddJunction(ByVal JctType As JunctionTypeEnum) As Integer
+        FORMWorkspace.JunctionDragEnd(JctType, 100.0F + 60 * MaxJctIndex, 100.0F, Workspace_Form.CtrlKeyDownEnum.None)
+        Return MaxJctIndex
+    End Function
+
+    ''' <summary>Opens the junction's property form as a double-click does; returns Cancel_Op.</summary>
+    Private Function OpenJunctionForm(Of T As Form)(ByVal JctIndex As Integer, ByRef Watch As DialogWatch, Optional ByVal Inspect As Action(Of T) = Nothing) As Boolean
+        Dim Cancel As Boolean
+        FORMWorkspace.WorkspaceJctIndex = JctIndex
+        Watch = WhileShown(Of T)(Sub() ShowJctSpecForm(0, Cancel), Inspect)
+        Return Cancel
+    End Function
+
+    ' Issue 8 (D3, E/J, L, A2): the forms whose designer code was written open without a missing
+    ' resource, each created where the program creates it.
+    <Test>
+    Public Sub FormsWithWrittenDesignersOpen()
+        StartBehindLicenceCheck()
+        Dim Watch As DialogWatch = Nothing
+
+        For Each Item In {New With {.JctType = JunctionTypeEnum.PUMP, .FormType = GetType(Pump_Form)},
+                          New With {.JctType = JunctionTypeEnum.CHECK_VALVE, .FormType = GetType(CheckValve_Form)},
+                          New With {.JctType = JunctionTypeEnum.TANK, .FormType = GetType(Tank_Form)}}
+            Dim JctIndex As Integer = AddJunction(Item.JctType)
+            Select Case Item.JctType
+                Case JunctionTypeEnum.PUMP : OpenJunctionForm(Of Pump_Form)(JctIndex, Watch)
+                Case JunctionTypeEnum.CHECK_VALVE : OpenJunctionForm(Of CheckValve_Form)(JctIndex, Watch)
+                Case JunctionTypeEnum.TANK : OpenJunctionForm(Of Tank_Form)(JctIndex, Watch)
+            End Select
+            Assert.That(Watch.Shown.Count, [Is].EqualTo(1), Item.FormType.Name & " shown")
+            Assert.That(Watch.Messages, [Is].Empty, Item.FormType.Name & " messages")
+        Next
+
+        ' Database > Cost Library...
+        Watch = WhileShown(Of DBCreate_Cost_Form)(Sub() FORMMDI.MNU_DatabaseCostDatabaseCreate())
+        Assert.That(Watch.Shown.Count, [Is].EqualTo(1), "DBCreate_Cost_Form shown")
+        Assert.That(Watch.Messages, [Is].Empty, "DBCreate_Cost_Form messages")
+
+        ' Tools > Excel Export Manager > Open...
+        Watch = WhileShown(Of ExcelExportManager_Form)(Sub() FORMMDI.tb_tools_ExcelExportManager.PerformClick())
+        Assert.That(Watch.Shown.Count, [Is].EqualTo(1), "ExcelExportManager_Form shown")
+        Assert.That(Watch.Messages, [Is].Empty, "ExcelExportManager_Form messages")
+
+        ' The start-up window, as Start_Form shows it when GeneralPref.ShowStartUpWindow is set.
+        Watch = WhileShown(Of StartupControl_Form)(Sub()
+                                                       Dim SuiForm As New StartupControl_Form
+                                                       SuiForm.ShowDialog(FORMMDI)
+                                                       DisposeControls(SuiForm)
+                                                   End Sub)
+        Assert.That(Watch.Shown.Count, [Is].EqualTo(1), "StartupControl_Form shown")
+        Assert.That(Watch.Messages, [Is].Empty, "StartupControl_Form messages")
+    End Sub
+
+    ' Issue 14 (D3): a valve added on the workspace opens its property form with its tabs and its
+    ' editors showing the junction; cancelling reports Cancel_Op.
+    <Test>
+    Public Sub ValveFormOpensWithTabsAndEditors()
+        StartBehindLicenceCheck()
+        Dim JctIndex As Integer = AddJunction(JunctionTypeEnum.VALVE)
+        Dim Watch As DialogWatch = Nothing
+        Dim PageCount As Integer
+        Dim ShownName As String = Nothing, ShownNumber As String = Nothing
+        Dim Cancel As Boolean = OpenJunctionForm(Of Valve_Form)(JctIndex, Watch,
+            Sub(f)
+                PageCount = f.TAB_Specs.TabPages.Count
+                ShownName = CType(f, iCommonJunctionForm).cCMB_Name.Text
+                ShownNumber = CType(f, iCommonJunctionForm).cTXT_JctNumber.Text
+            End Sub)
+        Assert.That(Watch.Messages, [Is].Empty)
+        Assert.That(Watch.Shown.Count, [Is].EqualTo(1))
+        Assert.That(PageCount, [Is].GreaterThan(1))
+        Assert.That(ShownName, [Is].EqualTo(JctObj(JctIndex).Name))
+        Assert.That(ShownNumber, [Is].EqualTo(CStr(JctObj(JctIndex).Number)))
+        Assert.That(Cancel, [Is].True)
+        Assert.That(FORMWorkspace.WorkspaceJctIndex, [Is].EqualTo(0))
+    End Sub
+
+    ' D3: OK on the valve's property form writes an edited name back to the junction and the open
+    ' is not cancelled.
+    <Test>
+    Public Sub ValveFormOkWritesNameToJunction()
+        StartBehindLicenceCheck()
+        Dim JctIndex As Integer = AddJunction(JunctionTypeEnum.VALVE)
+        Dim Watch As DialogWatch = Nothing
+        Dim Cancel As Boolean = OpenJunctionForm(Of Valve_Form)(JctIndex, Watch,
+            Sub(f)
+                CType(f, iCommonJunctionForm).cCMB_Name.Text = "Inlet Valve"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        Assert.That(Watch.Messages, [Is].Empty)
+        Assert.That(Cancel, [Is].False)
+        Assert.That(JctObj(JctIndex).Name, [Is].EqualTo("Inlet Valve"))
+    End Sub
+
+    ' Issue 9 (C1): a toolbox button dropped on the workspace reaches DiagramWS_DragDrop (joined this
+    ' year), which adds that junction type where it is dropped.
+    <Test>
+    Public Sub ToolboxDropOnWorkspaceAddsJunction()
+        StartBehindLicenceCheck()
+        Dim Before As Integer = MaxJctIndex
+        Dim Button As ToolStripButton = FORMWorkspace.IMGToolbox08
+        Dim Screen As Drawing.Point = FORMWorkspace.DiagramWS.PointToScreen(New Drawing.Point(50, 40))
+        Dim Args As New DragEventArgs(New DataObject(Button), 0, Screen.X, Screen.Y, DragDropEffects.Copy, DragDropEffects.Copy)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMWorkspace.DiagramWS, {Args})
+        Assert.That(MaxJctIndex, [Is].EqualTo(Before + 1))
+        Assert.That(JctObj(MaxJctIndex).JctType, [Is].EqualTo(CInt(JunctionTypeEnum.VALVE)))
+        Assert.That(JctObj(MaxJctIndex).GoJunction, [Is].Not.Null)
+        Assert.That(FORMWorkspace.DiagramWS.Document.Contains(JctObj(MaxJctIndex).GoJunction), [Is].True)
+    End Sub
+
+    ' D3 error path: a junction type with no property form is refused with the program's message
+    ' and the open is cancelled.
+    <Test>
+    Public Sub JunctionTypeWithoutFormIsRefused()
+        StartBehindLicenceCheck()
+        Dim JctIndex As Integer = AddJunction(JunctionTypeEnum.THREE_WAY_VALVE)
+        Dim Watch As DialogWatch = Nothing
+        Dim Cancel As Boolean = OpenJunctionForm(Of NoForm)(JctIndex, Watch)
+        Assert.That(Cancel, [Is].True)
+        Assert.That(Watch.Messages.Count, [Is].EqualTo(1))
+        Assert.That(Watch.Messages(0), Does.Contain("Junction type not available yet."))
+        Assert.That(FORMWorkspace.WorkspaceJctIndex, [Is].EqualTo(0))
+    End Sub
+
+End Class

@@ -1,0 +1,369 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text
+Imports System.Windows.Forms
+Imports ClosedXML.Excel
+
+''' <summary>
+''' Exchange jobs: EPANET import/export (L1/L2), GIS shapefile import (L3), Excel change import
+''' (L9) and the Excel export manager (L8/L11), run through the program's own routines behind the
+''' licence check. Test files are written by the tests in a temporary folder.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class ImportExportTests
+
+    Private mFolder As String
+    Private mStartFolder As String
+
+    <OneTimeSetUp>
+    Public Sub MakeFolder()
+        mStartFolder = Environment.CurrentDirectory
+        mFolder = Path.Combine(Path.GetTempPath(), "exchange-tests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub RemoveFolder()
+        ' The open dialog makes the picked file's folder the current one.
+        Environment.CurrentDirectory = mStartFolder
+        Try
+            Directory.Delete(mFolder, True)
+        Catch
+        End Try
+    End Sub
+
+#Region "Jobs"
+
+    ' L3: the GIS import reads a polyline shapefile and places one pipe per line on the
+    ' workspace (the steps of GISMainForm's Add File and Import buttons).
+    <Test>
+    Public Sub GisShapefileImportPlacesItsPipes()
+        StartProgram()
+        Dim PipesBefore As Integer = MaxPipeIndex
+        Dim Wrapper As EGISWrapper = ImportTwoLineShapefile("lines")
+        Assert.That(Wrapper.ShapeFileObjectType, [Is].EqualTo(ComponentData.objtypesEnum.objtypePipe))
+        Assert.That(Wrapper.GetShapes.Count, [Is].EqualTo(2))
+        Assert.That(MaxPipeIndex, [Is].EqualTo(PipesBefore + 2))
+        ' Each pipe keeps its line's points in its notes and takes the scaled line length.
+        Dim Second As Pipe_Cls = PipeObj(MaxPipeIndex)
+        Assert.That(Second.Notes, Does.Contain("X: 100").And.Contain("Y: 250"))
+        Assert.That(Second.LengthTotal, [Is].EqualTo(Math.Sqrt(100 ^ 2 + 150 ^ 2)).Within(0.01))
+    End Sub
+
+    ' L9: Import Excel Change Data reads the "AFT Transfer" sheet of a workbook picked in the
+    ' open dialog and applies a confirmed change to a pipe.
+    <Test>
+    Public Sub ExcelChangeImportAppliesAPipeChange()
+        StartProgram()
+        ImportTwoLineShapefile("forchange")
+        Dim Target As Pipe_Cls = PipeObj(MaxPipeIndex)
+        Dim Book As String = Path.Combine(mFolder, "changes.xlsx")
+        Using Wb As New XLWorkbook()
+            Dim Ws = Wb.Worksheets.Add("AFT Transfer")
+            Ws.Cell(1, 2).Value = "Confirm"
+            Ws.Cell(2, 2).Value = "Y"
+            Ws.Cell(2, 3).Value = "Pipe"
+            Ws.Cell(2, 4).Value = "P" & Target.Number
+            Ws.Cell(2, 5).Value = "Length"
+            Ws.Cell(2, 6).Value = "Set equal to value"
+            Ws.Cell(2, 7).Value = 123.5
+            Wb.SaveAs(Book)
+        End Using
+
+        AnswerOpenDialog(FORMMDI.CMDialogOpen, Book)
+        Dim Log As List(Of String) = CloseNextInfoForm()
+        ReadExcelObjChanges()
+
+        Assert.That(Target.LengthTotal, [Is].EqualTo(123.5F).Within(0.001), String.Join(vbLf, Log))
+        Assert.That(Log, Has.Some.Contains("Length"))
+    End Sub
+
+    ' L3 rule: a shapefile of a type the import does not handle (polygons) is refused with the
+    ' reason, and nothing of it is read.
+    <Test>
+    Public Sub GisImportRefusesPolygonShapefile()
+        Dim Shp As String = Path.Combine(mFolder, "areas.shp")
+        WritePolylineShapefile(Shp, {New Double() {0, 0, 0, 100}}, {"Area"}, 5)
+        Dim Wrapper As New EGISWrapper(Shp)
+        Dim Failure As String = "", Caution As String = ""
+        Assert.That(Wrapper.ProcessShapeFile(Failure, Caution), [Is].False)
+        Assert.That(Failure, Does.Contain("unsupported shape type").And.Contain("Polygon"))
+        Assert.That(Wrapper.GetShapes, [Is].Empty)
+    End Sub
+
+    ' L9 error path: a confirmed row naming a pipe the model does not have is listed as an error in
+    ' the change log, and the model's pipes keep their data.
+    <Test>
+    Public Sub ExcelChangeImportReportsMissingPipe()
+        StartProgram()
+        ImportTwoLineShapefile("formissing")
+        Dim Target As Pipe_Cls = PipeObj(MaxPipeIndex)
+        Dim LengthBefore As Single = Target.LengthTotal
+        Dim Book As String = Path.Combine(mFolder, "missing.xlsx")
+        Using Wb As New XLWorkbook()
+            Dim Ws = Wb.Worksheets.Add("AFT Transfer")
+            Ws.Cell(2, 2).Value = "Y"
+            Ws.Cell(2, 3).Value = "Pipe"
+            Ws.Cell(2, 4).Value = "P9999"
+            Ws.Cell(2, 5).Value = "Length"
+            Ws.Cell(2, 6).Value = "Set equal to value"
+            Ws.Cell(2, 7).Value = 5
+            Wb.SaveAs(Book)
+        End Using
+
+        AnswerOpenDialog(FORMMDI.CMDialogOpen, Book)
+        Dim Log As List(Of String) = CloseNextInfoForm()
+        ReadExcelObjChanges()
+
+        Assert.That(Log, Has.Some.Contains("Row = 2").And.Some.Contains("9999"), String.Join(vbLf, Log))
+        Assert.That(Log, Has.Some.Contains("NONE"))
+        Assert.That(Target.LengthTotal, [Is].EqualTo(LengthBefore))
+    End Sub
+
+    ' L1/L2: File > Import EPANET (MNU_File_ImportEPA) reads a network input file into an empty
+    ' model (its reservoir and junction become junctions joined by its pipe), and File > Export
+    ' EPANET (MNU_File_ExportEPA) writes the model back out with the same pipe.
+    <Test>
+    Public Sub EpanetImportAndExportRoundTrip()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "tiny.inp")
+        File.WriteAllLines(Inp, {"[TITLE]", "tiny", "", "[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  5  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  100  0  Open  ;", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Assert.That(MaxPipeIndex, [Is].EqualTo(1))
+        Assert.That(MaxJctIndex, [Is].EqualTo(2))
+        Assert.That(PipeObj(1).LengthTotal, [Is].EqualTo(1000).Within(0.01))
+
+        Dim Out As String = Path.Combine(mFolder, "back.inp")
+        Dim Messages As List(Of String) = RunTransferEpa("MNU_File_ExportEPA", Out, Function(F) F.BTN_Export)
+        Assert.That(Messages, Has.Some.Contains("The export was successful."))
+        Dim Lines As String() = File.ReadAllLines(Out)
+        Dim PipeRows = Lines.SkipWhile(Function(L) L.Trim() <> "[PIPES]").Skip(1).TakeWhile(Function(L) Not L.Trim().StartsWith("[")) _
+            .Where(Function(L) L.Trim().Length > 0 AndAlso Not L.Trim().StartsWith(";")).ToList()
+        Assert.That(PipeRows.Count, [Is].EqualTo(1), String.Join(vbLf, Lines))
+        Assert.That(Double.Parse(PipeRows(0).Split({" "c, vbTab(0)}, StringSplitOptions.RemoveEmptyEntries)(3), Globalization.CultureInfo.InvariantCulture),
+                    [Is].EqualTo(1000).Within(0.01), PipeRows(0))
+    End Sub
+
+    ' L8/L11 error path: "Export Now" (tb_File_ExportExcelNow) on a model without results reports
+    ' that the scenario's output file is missing and leaves the chosen workbook as it was. (The
+    ' export of solved values is not tested: a run needs the native REFPROP.DLL, absent here.)
+    <Test>
+    Public Sub ExcelExportNowWithoutResultsReportsMissingOutput()
+        StartProgram()
+        NewModel()
+        Dim Book As String = Path.Combine(mFolder, "export.xlsx")
+        Using Wb As New XLWorkbook()
+            Wb.Worksheets.Add("Results").Cell("A1").Value = "kept"
+            Wb.SaveAs(Book)
+        End Using
+        ExcelExportMgr.ClearAllExportItems()
+        ExcelExportMgr.FileLocationType = 1 ' existing workbook
+        ExcelExportMgr.WorkBookPathName = Book
+        ExcelExportMgr.AddExportItem(New ExcelExportItem With {
+            .ExportItemID = ExcelExportMgr.GetNextExportItemIDToUse(), .ApplyToExport = True,
+            .ExportType = exportTypesEnum.exportTransposedTable, .SourceObjectType = ComponentData.objtypesEnum.objtypePipe,
+            .ObjectTag = 1, .ParameterID = PipeOutputParameters.OUT_PIPE_MDOT, .Units = "lbm/sec",
+            .SheetName = "Results", .StartCell = "B2", .EndCell = "B2"})
+
+        Dim Report As List(Of String) = CloseNextInfoForm()
+        ExcelExportMgr.ExecuteExcelExport(FORMMDI, True, True)
+
+        Assert.That(Report, Has.Some.Contains(".out file").And.Some.Contains("does not exist"), String.Join(vbLf, Report))
+        Using Wb As New XLWorkbook(Book)
+            Assert.That(Wb.Worksheet("Results").Cell("A1").GetString(), [Is].EqualTo("kept"))
+            Assert.That(Wb.Worksheet("Results").Cell("B2").IsEmpty(), [Is].True)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Test helpers"
+
+    ''' <summary>The program behind the licence check, its main window shown (a start that failed
+    ''' in an earlier test is not run again, so it is checked here).</summary>
+    Private Shared Sub StartProgram()
+        StartBehindLicenceCheck()
+        Assert.That(FORMMDI IsNot Nothing AndAlso FORMMDI.Visible, [Is].True, "the main window is not shown")
+    End Sub
+
+    ''' <summary>A new, empty model (the previous test's model counts as saved, so no save prompt).</summary>
+    Private Shared Sub NewModel()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Assert.That(New AFTAPI.AFTAPIService().AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+    End Sub
+
+    ''' <summary>Writes a polyline shapefile with two lines and imports it as the GIS form does.</summary>
+    Private Function ImportTwoLineShapefile(Name As String) As EGISWrapper
+        Dim Shp As String = Path.Combine(mFolder, Name & ".shp")
+        WritePolylineShapefile(Shp, {New Double() {0, 0, 0, 100}, New Double() {0, 100, 100, 250}}, {"LineA", "LineB"})
+        ' Add File button: load, read and scale the file.
+        Dim Wrapper As New EGISWrapper(Shp)
+        Dim Failure As String = "", Caution As String = ""
+        Assert.That(Wrapper.ProcessShapeFile(Failure, Caution), [Is].True, Failure)
+        Assert.That(Wrapper.GetWorkspaceScale(), [Is].True)
+        Wrapper.SelectedUnits = ComponentData.ParameterData.PreferredUnits(0).ToString
+        Dim Files As New Dictionary(Of Integer, EGISWrapper) From {{1, Wrapper}}
+        ' LoadFileInfoToGrid: scale 1:1 until the user sets a scale.
+        Wrapper.ScalePipeLengths(1.0R, 1.0R)
+        ' Import button.
+        GISImport.TempObjectsClear()
+        GISImport.GISPlaceComponents(Files)
+        Return Wrapper
+    End Function
+
+    ''' <summary>An ESRI polyline (or, by ShapeType, polygon) shapefile (.shp, .shx, .dbf with one text field NAME).</summary>
+    Private Shared Sub WritePolylineShapefile(ShpPath As String, Lines As Double()(), Names As String(), Optional ShapeType As Integer = 3)
+        Dim Records As New List(Of Byte())
+        For Each L As Double() In Lines
+            Using Ms As New MemoryStream(), W As New BinaryWriter(Ms)
+                W.Write(ShapeType)
+                W.Write(Math.Min(L(0), L(2))) : W.Write(Math.Min(L(1), L(3)))
+                W.Write(Math.Max(L(0), L(2))) : W.Write(Math.Max(L(1), L(3)))
+                W.Write(1) : W.Write(2) : W.Write(0)
+                For Each V As Double In L
+                    W.Write(V)
+                Next
+                Records.Add(Ms.ToArray())
+            End Using
+        Next
+        Dim All As Double() = Lines.SelectMany(Function(L) L).ToArray()
+        Dim Xs = All.Where(Function(v, i) i Mod 2 = 0), Ys = All.Where(Function(v, i) i Mod 2 = 1)
+        Dim ShpLength As Integer = 100 + Records.Sum(Function(R) R.Length + 8)
+        Dim ShxLength As Integer = 100 + 8 * Records.Count
+        Using Shp As New BinaryWriter(File.Create(ShpPath)), Shx As New BinaryWriter(File.Create(Path.ChangeExtension(ShpPath, ".shx")))
+            For Each Pair In {Tuple.Create(Shp, ShpLength), Tuple.Create(Shx, ShxLength)}
+                Dim W As BinaryWriter = Pair.Item1
+                WriteBigEndian(W, 9994)
+                For i As Integer = 1 To 5
+                    W.Write(0)
+                Next
+                WriteBigEndian(W, Pair.Item2 \ 2)
+                W.Write(1000) : W.Write(ShapeType)
+                W.Write(Xs.Min()) : W.Write(Ys.Min()) : W.Write(Xs.Max()) : W.Write(Ys.Max())
+                For i As Integer = 1 To 4
+                    W.Write(0.0R)
+                Next
+            Next
+            Dim Offset As Integer = 100
+            For i As Integer = 0 To Records.Count - 1
+                WriteBigEndian(Shp, i + 1) : WriteBigEndian(Shp, Records(i).Length \ 2) : Shp.Write(Records(i))
+                WriteBigEndian(Shx, Offset \ 2) : WriteBigEndian(Shx, Records(i).Length \ 2)
+                Offset += Records(i).Length + 8
+            Next
+        End Using
+        ' dBase III table: one character field NAME, 10 wide.
+        Using Dbf As New BinaryWriter(File.Create(Path.ChangeExtension(ShpPath, ".dbf")))
+            Dbf.Write(CByte(3)) : Dbf.Write(CByte(124)) : Dbf.Write(CByte(1)) : Dbf.Write(CByte(1))
+            Dbf.Write(Names.Length) : Dbf.Write(CShort(65)) : Dbf.Write(CShort(11))
+            Dbf.Write(New Byte(19) {})
+            Dim Field(31) As Byte
+            Encoding.ASCII.GetBytes("NAME").CopyTo(Field, 0)
+            Field(11) = AscW("C"c) : Field(16) = 10
+            Dbf.Write(Field)
+            Dbf.Write(CByte(&HD))
+            For Each N As String In Names
+                Dbf.Write(CByte(AscW(" "c)))
+                Dbf.Write(Encoding.ASCII.GetBytes(N.PadRight(10)))
+            Next
+            Dbf.Write(CByte(&H1A))
+        End Using
+    End Sub
+
+    Private Shared Sub WriteBigEndian(W As BinaryWriter, Value As Integer)
+        Dim B As Byte() = BitConverter.GetBytes(Value)
+        Array.Reverse(B)
+        W.Write(B)
+    End Sub
+
+    ''' <summary>Runs a File menu EPANET command: its transfer window gets the file path (as its
+    ''' Browse button would set it) and its Import/Export button is clicked. Returns the messages shown.</summary>
+    Private Shared Function RunTransferEpa(MenuRoutine As String, FilePath As String, GetButton As Func(Of TransferEPA_Form, Button)) As List(Of String)
+        Dim Ticker As New Timer With {.Interval = 200}
+        AddHandler Ticker.Tick,
+            Sub()
+                For Each F As Form In Application.OpenForms
+                    If TypeOf F Is TransferEPA_Form AndAlso F.Visible Then
+                        Ticker.Stop()
+                        Ticker.Dispose()
+                        Dim Transfer As TransferEPA_Form = CType(F, TransferEPA_Form)
+                        Transfer.TXT_Path.Text = FilePath
+                        GetButton(Transfer).Enabled = True
+                        GetButton(Transfer).PerformClick()
+                        Exit Sub
+                    End If
+                Next
+            End Sub
+        Ticker.Start()
+        ' The command ends with a message box (success or errors): its text is kept and it is closed.
+        Dim Messages As New List(Of String)
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick,
+            Sub()
+                For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If F.Visible AndAlso F.GetType().Name = "MessageBoxForm" Then
+                        Messages.Add(String.Join(" | ", F.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance) _
+                            .Where(Function(Fi) Fi.FieldType Is GetType(String)).Select(Function(Fi) CStr(Fi.GetValue(F)))))
+                        F.DialogResult = DialogResult.OK
+                        F.Close()
+                    End If
+                Next
+            End Sub
+        Closer.Start()
+        Try
+            GetType(MDI_Form).GetMethod(MenuRoutine, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMMDI, Nothing)
+        Finally
+            Closer.Stop()
+            Closer.Dispose()
+        End Try
+        Return Messages
+    End Function
+
+    ''' <summary>Answers the next showing of a file dialog with a file path and its Open button
+    ''' (the dialog of Mono's Windows Forms, driven through its own controls).</summary>
+    Private Shared Sub AnswerOpenDialog(Dialog As FileDialog, FilePath As String)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Ticker As New Timer With {.Interval = 200}
+        AddHandler Ticker.Tick,
+            Sub()
+                Dim DialogWindow As Form = CType(GetType(FileDialog).GetField("form", Flags).GetValue(Dialog), Form)
+                If DialogWindow Is Nothing OrElse Not DialogWindow.Visible Then Exit Sub
+                Ticker.Stop()
+                Ticker.Dispose()
+                CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = FilePath
+                GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Flags).Invoke(Dialog, {Nothing, EventArgs.Empty})
+            End Sub
+        Ticker.Start()
+    End Sub
+
+    ''' <summary>Closes the next General_Info_Form shown (a job's log) and fills the returned list
+    ''' with its lines.</summary>
+    Private Shared Function CloseNextInfoForm() As List(Of String)
+        Dim Lines As New List(Of String)
+        Dim Ticker As New Timer With {.Interval = 200}
+        AddHandler Ticker.Tick,
+            Sub()
+                For Each F As Form In Application.OpenForms
+                    If TypeOf F Is General_Info_Form AndAlso F.Visible Then
+                        Ticker.Stop()
+                        Ticker.Dispose()
+                        For Each Item As Object In CType(F, General_Info_Form).LST_Info.Items
+                            Lines.Add(Item.ToString())
+                        Next
+                        F.Close()
+                        Exit Sub
+                    End If
+                Next
+            End Sub
+        Ticker.Start()
+        Return Lines
+    End Function
+
+#End Region
+
+End Class

@@ -1,0 +1,56 @@
+''' <summary>
+''' Building a small model through the program's own in-process API (as its parametric runs do)
+''' on the workspace. Tests begin behind the licence check (ProgramStart).
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class SolveTests
+
+    Private Const InletJctTag As Integer = 1
+    Private Const OutletJctTag As Integer = 2
+    Private Const PipeTag As Integer = 1
+
+    ''' <summary>A new model: two assigned-pressure junctions joined by one pipe, drawn with the API.</summary>
+    Private Shared Function BuildOnePipeModel() As AFTAPI.AFTAPIService
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, InletJctTag, 100, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, OutletJctTag, 500, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddPipe(PipeTag, InletJctTag, OutletJctTag), [Is].Empty)
+        Return Api
+    End Function
+
+    ' C1/C2 + issue 11: junctions and a pipe added through the program's API are on the workspace diagram.
+    <Test>
+    Public Sub ModelBuiltThroughApiIsOnWorkspace()
+        BuildOnePipeModel()
+        Dim Doc = FORMWorkspace.DiagramWS.Document
+        Assert.That(MaxJctIndex, [Is].EqualTo(2))
+        Assert.That(MaxPipeIndex, [Is].EqualTo(1))
+        Assert.That(Doc.Contains(JctObj(1).GoJunction), [Is].True)
+        Assert.That(Doc.Contains(JctObj(2).GoJunction), [Is].True)
+        Assert.That(Doc.Contains(PipeObj(1).GoPipe), [Is].True)
+    End Sub
+
+    ' C2: a pipe drawn from one junction to another is joined to them, inlet to outlet, by the
+    ' connection pass the Run command makes first (MNU_AnalysisRun: AutoConnectAll).
+    <Test>
+    Public Sub PipeDrawnBetweenJunctionsIsConnectedToThem()
+        BuildOnePipeModel()
+        AutoConnectAll(False)
+        Assert.That(PipeObj(1).UpstreamJctIndex, [Is].EqualTo(JctTagRegister.GetObjIndexFromTag(InletJctTag)))
+        Assert.That(PipeObj(1).DownstreamJctIndex, [Is].EqualTo(JctTagRegister.GetObjIndexFromTag(OutletJctTag)))
+    End Sub
+
+    ' C1/C2 rule: a junction or pipe number already in use is refused, and nothing is added.
+    <Test>
+    Public Sub NumberAlreadyInUseIsRefused()
+        Dim Api = BuildOnePipeModel()
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, InletJctTag, 300, 400), [Is].EqualTo("ERR"))
+        Assert.That(Api.AFTAPIAddPipeByCoords(PipeTag, 100, 400, 500, 400), [Is].EqualTo("ERR"))
+        Assert.That(MaxJctIndex, [Is].EqualTo(2))
+        Assert.That(MaxPipeIndex, [Is].EqualTo(1))
+    End Sub
+
+End Class
