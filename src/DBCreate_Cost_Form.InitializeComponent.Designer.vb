@@ -840,7 +840,7 @@ Partial Class DBCreate_Cost_Form
         Me.FRM_Sort.Controls.Add(Me.OPT_Sort_MaterialTypeSize)
         Me.FRM_Sort.Location = New System.Drawing.Point(2402, 71)
         Me.FRM_Sort.Name = "FRM_Sort"
-        Me.FRM_Sort.Size = New System.Drawing.Size(186, 157)
+        Me.FRM_Sort.Size = New System.Drawing.Size(186, 246)
         Me.FRM_Sort.Text = "Sort"
         '
         'GRD_MaterialCosts
@@ -977,14 +977,14 @@ Partial Class DBCreate_Cost_Form
         '
         'BTN_MaterialExport
         '
-        Me.BTN_MaterialExport.Location = New System.Drawing.Point(8, 184)
+        Me.BTN_MaterialExport.Location = New System.Drawing.Point(8, 155)
         Me.BTN_MaterialExport.Name = "BTN_MaterialExport"
         Me.BTN_MaterialExport.Size = New System.Drawing.Size(85, 25)
         Me.BTN_MaterialExport.Text = "Material Export"
         '
         'BTN_MaterialImport
         '
-        Me.BTN_MaterialImport.Location = New System.Drawing.Point(8, 213)
+        Me.BTN_MaterialImport.Location = New System.Drawing.Point(8, 184)
         Me.BTN_MaterialImport.Name = "BTN_MaterialImport"
         Me.BTN_MaterialImport.Size = New System.Drawing.Size(85, 25)
         Me.BTN_MaterialImport.Text = "Material Import"
@@ -1001,8 +1001,8 @@ Partial Class DBCreate_Cost_Form
         'FRM_ANSDiscreteOptions
         '
         Me.FRM_ANSDiscreteOptions.Controls.Add(Me.TVW_AddLoss)
-        Me.FRM_ANSDiscreteOptions.Controls.Add(Me.BTN_MaterialExport)
-        Me.FRM_ANSDiscreteOptions.Controls.Add(Me.BTN_MaterialImport)
+        Me.FRM_Sort.Controls.Add(Me.BTN_MaterialExport)
+        Me.FRM_Sort.Controls.Add(Me.BTN_MaterialImport)
         Me.FRM_ANSDiscreteOptions.Location = New System.Drawing.Point(8, 8)
         Me.FRM_ANSDiscreteOptions.Name = "FRM_ANSDiscreteOptions"
         Me.FRM_ANSDiscreteOptions.Size = New System.Drawing.Size(236, 248)

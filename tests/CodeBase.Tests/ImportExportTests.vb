@@ -181,6 +181,106 @@ Public Class ImportExportTests
         End Using
     End Sub
 
+    ' I4: the cost library window (Database > Create Cost Library, MNU_DatabaseCostDatabaseCreate)
+    ' exports a pipe cost template: New library on an engineering library (a small one of the
+    ' test's, picked with the selector's Browse button), a material picked in its tree, Export
+    ' (BTN_MaterialExport), the column window's Export button and the save dialog. The written
+    ' .xlsx opens and holds the headers and the material's size/type rows.
+    <Test>
+    Public Sub CostTemplateExportWritesWorkbookWithMaterialRows()
+        StartProgram()
+        Dim Book As String = Path.Combine(mFolder, "costs.xlsx")
+        Dim Library As String = Path.Combine(mFolder, "englib.dat")
+        File.WriteAllLines(Library, {"TEST ENGINEERING LIBRARY", "[Pipe Material List]", "Number = 2",
+            "1,Test Steel,2 inch,STD,2.067,inches", "1,Test Steel,2 inch,XS,1.939,inches"})
+        Dim Material As String = Nothing, FirstSize As String = Nothing, FirstType As String = Nothing
+        Dim Stage As Integer = 0
+        Dim Messages As New List(Of String)
+        Dim Failure As Exception = Nothing
+        ' Mono does not tick a timer again while its handler runs, so each button that opens a
+        ' modal window gets a new ticker for the time it is open.
+        Dim Tick As EventHandler = Nothing
+        Dim Click As Action(Of Button) =
+            Sub(B)
+                Dim Inner As New Timer With {.Interval = 200}
+                AddHandler Inner.Tick, Tick
+                Inner.Start()
+                Try
+                    B.PerformClick()
+                Finally
+                    Inner.Stop()
+                    Inner.Dispose()
+                End Try
+            End Sub
+        Tick =
+            Sub(Sender, E)
+                Try
+                    For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If Not F.Visible Then Continue For
+                        If TypeOf F Is DBCreate_Cost_Form AndAlso Stage = 0 Then
+                            Stage = 1
+                            Dim CostForm As DBCreate_Cost_Form = CType(F, DBCreate_Cost_Form)
+                            Click(CostForm.BTN_New)
+                            Assert.That(CostForm.TVW_Materials.Nodes.Count, [Is].GreaterThan(0), "no materials in the new library")
+                            Dim Node As TreeNode = CostForm.TVW_Materials.Nodes(0)
+                            Material = Node.Text : FirstSize = Node.Nodes(0).Text : FirstType = Node.Nodes(0).Nodes(0).Text
+                            CostForm.TAB_Specs.SelectedTab = CostForm.TAB_PipeMaterials
+                            CostForm.TVW_Materials.SelectedNode = Node
+                            Stage = 2
+                            Click(CostForm.BTN_MaterialExport)
+                            Stage = 4
+                            Click(CostForm.BTN_Close)
+                        ElseIf TypeOf F Is DBSelect_Form AndAlso Stage = 1 Then
+                            Click(CType(F, DBSelect_Form).BTN_Browse)
+                        ElseIf F.GetType().Name = "DialogForm" AndAlso Stage = 1 Then
+                            AnswerShownFileDialog(F, Library)
+                        ElseIf TypeOf F Is DBExport_PipeJctForCosts_Form AndAlso Stage = 2 Then
+                            Stage = 3
+                            Click(CType(F, DBExport_PipeJctForCosts_Form).BTN_Export)
+                        ElseIf F.GetType().Name = "DialogForm" AndAlso Stage = 3 Then
+                            AnswerShownFileDialog(F, Book)
+                        ElseIf F.GetType().Name = "MessageBoxForm" Then
+                            Messages.Add(String.Join(" | ", F.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance) _
+                                .Where(Function(Fi) Fi.FieldType Is GetType(String)).Select(Function(Fi) CStr(Fi.GetValue(F)))))
+                            F.DialogResult = DialogResult.OK
+                            F.Close()
+                        End If
+                    Next
+                Catch Ex As Exception
+                    ' Ends the job: every window it opened is closed and the failure reported after.
+                    If Failure Is Nothing Then Failure = Ex
+                    Stage = 9
+                    For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If F IsNot FORMMDI AndAlso F.Visible AndAlso F.Modal Then F.Close()
+                    Next
+                End Try
+            End Sub
+        Dim Ticker As New Timer With {.Interval = 200}
+        AddHandler Ticker.Tick, Tick
+        Ticker.Start()
+        Try
+            FORMMDI.MNU_DatabaseCostDatabaseCreate()
+        Finally
+            Ticker.Stop()
+            Ticker.Dispose()
+        End Try
+
+        If Failure IsNot Nothing Then Assert.Fail(Failure.ToString())
+        Assert.That(Messages, Has.Some.Contains("Cost data has been exported"), String.Join(vbLf, Messages))
+        Using Wb As New XLWorkbook(Book)
+            Dim Ws = Wb.Worksheet(1)
+            Assert.That(Ws.Cell(2, 1).GetString(), [Is].EqualTo("Cost Units:"))
+            Assert.That(Ws.Cell(3, 1).GetString(), [Is].EqualTo("Length Units:"))
+            Assert.That(Ws.Cell(5, 1).GetString(), [Is].EqualTo("Material Name"))
+            Assert.That(Ws.Cell(5, 2).GetString(), [Is].EqualTo("Size"))
+            ' A new library has no costs: the first row is the material's first size and type.
+            Assert.That({Material, FirstSize, FirstType}, [Is].EqualTo({"Test Steel", "2 inch", "STD"}))
+            Assert.That({Ws.Cell(6, 1).GetString(), Ws.Cell(6, 2).GetString(), Ws.Cell(6, 3).GetString()},
+                        [Is].EqualTo({Material, FirstSize, FirstType}))
+            Assert.That(Ws.Cell(7, 3).GetString(), [Is].EqualTo("XS"))
+        End Using
+    End Sub
+
 #End Region
 
 #Region "Test helpers"
@@ -339,6 +439,15 @@ Public Class ImportExportTests
                 GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Flags).Invoke(Dialog, {Nothing, EventArgs.Empty})
             End Sub
         Ticker.Start()
+    End Sub
+
+    ''' <summary>Answers a shown file dialog window (Mono's DialogForm, whose owner is the
+    ''' dialog) with a file path and its Open/Save button.</summary>
+    Private Shared Sub AnswerShownFileDialog(DialogWindow As Form, FilePath As String)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Dialog As FileDialog = CType(DialogWindow.GetType().GetField("owner", Flags).GetValue(DialogWindow), FileDialog)
+        CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = FilePath
+        GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Flags).Invoke(Dialog, {Nothing, EventArgs.Empty})
     End Sub
 
     ''' <summary>Closes the next General_Info_Form shown (a job's log) and fills the returned list
