@@ -14,19 +14,6 @@ Module RefProp
 
 #Region "REFPROP DLL access functions, properly translated so the calling function name is 'realistic'"
 
-    '   call SETUPdll(ncomp,hfld,hfmix,hrf,ierr,herr)
-    Friend Declare Ansi Sub SETUPdll Lib "REFPROP.DLL" Alias "SETUPdll" _
-        (ByRef i As Long, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef hfld As String, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef hfmix As String, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef hrf As String, _
-        ByRef ierr As Long, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
-        ByRef ln1 As Long, _
-        ByRef ln2 As Long, _
-        ByRef ln3 As Long, _
-        ByRef ln4 As Long)
-
     '   call SETMIXdll(hmxnme,hfmix,hrf,ncc,hfile,x,ierr,herr
     Friend Declare Ansi Sub SETMIXdll Lib "REFPROP.DLL" Alias "SETMIXdll" _
         (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef hmxnme As String, _
@@ -42,11 +29,6 @@ Module RefProp
         ByRef ln3 As Long, _
         ByRef ln4 As Long, _
         ByRef ln5 As Long)
-
-    '   call SETPATHdll(path)   'OBSOLETE
-    Friend Declare Ansi Sub SETPATHdll Lib "REFPROP.DLL" Alias "SETPATHdll" _
-        (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef htype As String, _
-        ByRef ln As Long) 'length of character string in htype
 
     '      call SETMODdll(htype,hmix,hcomp,ierr,herr)
     Friend Declare Ansi Sub SETMODdll Lib "REFPROP.DLL" Alias "SETMODdll" _
@@ -100,18 +82,6 @@ Module RefProp
         ByRef Cv As Double, _
         ByRef Cp As Double, _
         ByRef w As Double, _
-        ByRef ierr As Long, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
-        ByRef ln As Long)
-
-    '   call TPRHOdll(t,p,x,kph,kguess,d,ierr,herr)
-    Friend Declare Ansi Sub TPRHOdll Lib "REFPROP.DLL" Alias "TPRHOdll" _
-        (ByRef t As Double, _
-        ByRef p As Double, _
-        ByRef x As Double, _
-        ByRef j As Long, _
-        ByRef i As Long, _
-        ByRef d As Double, _
         ByRef ierr As Long, _
         <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
         ByRef ln As Long)
@@ -397,19 +367,6 @@ Module RefProp
         ByRef p As Double, _
         ByRef rho As Double, _
         ByRef csat As Double, _
-        ByRef ierr As Long, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
-        ByRef ln As Long)
-
-    '   call DPTSATKdll(icomp,t,kph,p,rho,csat,dpdtsat,ierr,herr)
-    Friend Declare Ansi Sub DPTSATKdll Lib "REFPROP.DLL" Alias "DPTSATKdll" _
-        (ByRef icomp As Long, _
-        ByRef t As Double, _
-        ByRef kph As Long, _
-        ByRef p As Double, _
-        ByRef rho As Double, _
-        ByRef csat As Double, _
-        ByRef dpdtsat As Double, _
         ByRef ierr As Long, _
         <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
         ByRef ln As Long)
@@ -923,21 +880,10 @@ Module RefProp
         <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
         ByRef ln As Long)
 
-    '   call WMOLdll(x,wmix)
-    Friend Declare Ansi Sub WMOLdll Lib "REFPROP.DLL" Alias "WMOLdll" _
-        (ByRef x As Double, _
-        ByRef wm As Double)
-
     '   call XMASSdll(xmol,xkg,wmix)
     Friend Declare Ansi Sub XMASSdll Lib "REFPROP.DLL" Alias "XMASSdll" _
     (ByRef xmol As Double, _
     ByRef xkg As Double, _
-    ByRef wmix As Double)
-
-    '   call XMOLEdll(xkg,xmol,wmix)
-    Friend Declare Ansi Sub XMOLEdll Lib "REFPROP.DLL" Alias "XMOLEdll" _
-    (ByRef xkg As Double, _
-    ByRef xmol As Double, _
     ByRef wmix As Double)
 
     '   call QMASSdll(qmol,xl,xv,qkg,xlkg,xvkg,wliq,wvap,ierr,herr)
@@ -1066,16 +1012,6 @@ Module RefProp
 
 #End Region
 
-    '   call LIMITSdll(HTYP,X,TMIN,TMAX,DMAX,PMAX)
-    Friend Declare Ansi Sub LIMITSdll Lib "REFPROP.DLL" Alias "LIMITSdll" _
-       (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef htyp As String, _
-       ByRef x As Double, _
-       ByRef tmin As Double, _
-       ByRef tmax As Double, _
-       ByRef dmax As Double, _
-       ByRef pmax As Double, _
-       ByRef ln As Long)
-
     '   call PHFL1dll(P,h,z,kph,T,D,ierr,herr)
     Friend Declare Ansi Sub PHFL1dll Lib "REFPROP.DLL" Alias "PHFL1dll" _
         (ByRef p As Double, _
@@ -1087,25 +1023,6 @@ Module RefProp
         ByRef ierr As Long, _
         <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
         ByRef ln1 As Long)
-
-    '   Subroutine GETENUMdll(iFlag,hEnum,iEnum,ierr,herr)
-    Friend Declare Ansi Sub GETENUMdll Lib "REFPROP.DLL" Alias "GETENUMdll" _
-        (ByRef iFlag As Integer, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef hEnum As String, _
-        ByRef iEnum As Integer, _
-        ByRef ierr As Integer, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
-        ByRef i1 As Integer, _
-        ByRef i2 As Integer)
-
-    '      call TSATPdll (P,z,T,ierr,herr)
-    Friend Declare Ansi Sub TSATPdll Lib "REFPROP.DLL" Alias "TSATPdll" _
-        (ByRef P As Double, _
-        ByRef z As Double, _
-        ByRef T As Double, _
-        ByRef ierr As Integer, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
-        ByRef i1 As Integer)
 
     '      call ABFLSHdll(ab,a,b,z,iFlag,T,P,D,Dl,Dv,x,y,q,e,h,s,Cv,Cp,w,ierr,herr)
     Friend Declare Ansi Sub ABFLSHdll Lib "REFPROP.DLL" Alias "ABFLSHdll" _
@@ -1157,19 +1074,6 @@ Module RefProp
         ByRef i2 As Integer, _
         ByRef i3 As Integer)
 
-    '   subroutine ALLPROPS0dll(iOutPut, iFlag, T, D, z, output,  ierr, herr)
-    Friend Declare Ansi Sub ALLPROPS0dll Lib "REFPROP.DLL" Alias "ALLPROPS0dll" _
-    (ByRef iIn As Integer, _
-    ByRef iOut As Integer, _
-    ByRef iFlag As Integer, _
-    ByRef T As Double, _
-    ByRef D As Double, _
-    ByRef z As Double, _
-    ByRef Output As Double, _
-    ByRef ierr As Integer, _
-    <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
-    ByRef i1 As Integer)
-
     '   call ALLPROPS(hOut,iUnitNumb,iMass,iFlag,T,D,z,Output,hUnits,iUnits,ierr,herr)
     Public Declare Ansi Sub ALLPRP200dll Lib "REFPROP.DLL" Alias "ALLPRP200dll" _
            (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef hOut As String, _
@@ -1187,32 +1091,6 @@ Module RefProp
            ByRef i1 As Integer, _
            ByRef i2 As Integer, _
            ByRef i3 As Integer)
-
-    '   call REFPROPdll(hFld,hIn,hOut,iMass,iFlag,a,b,zm,Output,x,y,x3,q,ierr,herr)
-    Friend Declare Ansi Sub REFPROPdll Lib "REFPROP.DLL" Alias "REFPROPdll" _
-        (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef hFld As String, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef hIn As String, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef hOut As String, _
-        ByRef iUnitNumb As Integer, _
-        ByRef iMass As Integer, _
-        ByRef iFlag As Integer, _
-        ByRef a As Double, _
-        ByRef b As Double, _
-        ByRef zm As Double, _
-        ByRef Output As Double, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef hUnits As String, _
-        ByRef iUnits As Integer, _
-        ByRef x As Double, _
-        ByRef y As Double, _
-        ByRef x3 As Double, _
-        ByRef q As Double, _
-        ByRef ierr As Integer, _
-        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef herr As String, _
-        ByRef i1 As Integer, _
-        ByRef i2 As Integer, _
-        ByRef i3 As Integer, _
-        ByRef i4 As Integer, _
-        ByRef i5 As Integer)
 
 
     '   subroutine REFPROP1dll(hIn, hOut, iMass, a, b, zm, Output, q, ierr, herr)

@@ -377,7 +377,7 @@ Partial Module SOLVMOD2
                         ' REFPROP returns the molecular weight for the single-fluid composition
                         ' built here. Only element 0 is passed on.
                         RefProp.ConfigCompositionArray_SingleFLuid(PureFluidIR(IFluid), Composition)
-                        RefProp.WMOLdll(Composition(0), MW)
+                        WMOLdll(Composition(0), MW)
                         Mw_Prop(IFluid) = MW
                         Rg_Prop(IFluid) = (1.9858532979618 / Mw_Prop(IFluid))
                         Temp_Prop(IFluid) = 4 'deg. R
@@ -471,7 +471,7 @@ L4:
 
                 For N = 1 To NumberOfPureFluids
                     RefProp.ConfigCompositionArray_SingleFLuid(PureFluidIR(N), x)
-                    RefProp.WMOLdll(x(0), MW)
+                    WMOLdll(x(0), MW)
 
                     Mw_Prop(N) = MW
                     Rg_Prop(N) = (1.9858532979618 / Mw_Prop(N))
