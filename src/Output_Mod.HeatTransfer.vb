@@ -1,12 +1,13 @@
 Partial Module Output_Mod
 
     ''' <summary>
-    ''' True when the model solves heat transfer, i.e. the fluid properties are not held constant
-    ''' (SystemData.VariableProperties is not 0). With constant properties the flow is treated as
-    ''' isothermal and heat transfer inputs and outputs do not apply.
+    ''' True when the model solves heat transfer (junction temperatures, energy balance, pipe heat
+    ''' transfer): always in the gas applications, and in the liquid one (app 1) when the fluid
+    ''' properties are set to heat transfer (fluidVariablePropertiesHeatTransfer or its multi-fluid
+    ''' form, 2 and 3). The same rule as the relief valve's exit temperature (ReliefValve.2.vb).
     ''' </summary>
     Friend Function IsHeatTransferModeled() As Boolean
-        Return ComponentData.SystemData.VariableProperties <> 0
+        Return GetAppNumber() <> 1 OrElse ComponentData.SystemData.VariableProperties >= fluidVariablePropertiesEnum.fluidVariablePropertiesHeatTransfer
     End Function
 
 End Module

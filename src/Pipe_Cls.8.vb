@@ -500,9 +500,9 @@ Partial Friend Class Pipe_Cls
                     Case 0
                         'Reset the units for Roughness unless other units exist
                         If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
-                            If Not UnitsExist(mvarRoughnessUnits) Then mvarRoughnessUnits = SolverUnits(10)
+                            If Not UnitsExist(mvarRoughnessUnits) Then RoughnessUnits = SolverUnits(10)
                         Else
-                            mvarRoughnessUnits = NewUnitsParam
+                            RoughnessUnits = NewUnitsParam
                         End If
 
                         If UnitsExist(mvarRoughnessUnits) Then

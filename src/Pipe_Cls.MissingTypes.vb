@@ -10,9 +10,9 @@ Partial Class Pipe_Cls
         initialState_containsDrainingInterface
         initialState_containsFillingInterface
     End Enum
-    ''' <summary>Used in SolveMod.27.vb.</summary>
+    ''' <summary>Used in SolveMod.27.vb. Geometry 3 is the helical tube (GeometryText, PipeGeomEnum).</summary>
     Public Enum PipeGeometryEnum
-        PG_CoiledPipe
+        PG_CoiledPipe = 3
     End Enum
     ''' <summary>Used in SolveMod.89.vb.</summary>
     Public Enum solutionStatusEnum

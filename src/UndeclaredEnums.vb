@@ -3385,17 +3385,21 @@ Public Enum AFTOutput
     AFT_YES
 End Enum
 
-''' <summary>Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb.</summary>
+''' <summary>
+''' Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb. The pipe Geometry codes of GeometryText (Pipe_Mod.vb) and
+''' PipeGeomEnum: 0 cylindrical pipe, 1 annulus (bore from two dimensions), 2 noncylindrical (area and
+''' perimeter), 3 helical tube (coil), 4 rectangular duct.
+''' </summary>
 Public Enum pipeGeometries
-    Cylinder
-    Coil
-    Rectangle
-    Open_Rectangular
-    Closed_Rectangular
-    cylindrical
-    Rectangular
-    noncylindrical
-    Annular
+    Cylinder = 0
+    Coil = 3
+    Rectangle = 1
+    Open_Rectangular = 2
+    Closed_Rectangular = 4
+    cylindrical = 0
+    Rectangular = 4
+    noncylindrical = 2
+    Annular = 1
 End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
@@ -7067,9 +7071,9 @@ Public Enum ImpellerTypeEnum
     ImpellerRatio
 End Enum
 
-''' <summary>Used in Junction_Mod.8.vb.</summary>
+''' <summary>Used in Junction_Mod.8.vb. A junction's default icon size is -1 (JunctionCommon.10.vb, GlobalEdit_JctCommon_Form, Workspace_Mod.15.vb).</summary>
 Public Enum ImageSizeEnum
-    isizeUndefined
+    isizeUndefined = -1
 End Enum
 
 ''' <summary>Used in SolveMod.73.vb.</summary>
