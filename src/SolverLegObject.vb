@@ -489,7 +489,9 @@ Class SolverLegObject
         legtypeKnownDirect = 10
         legClosed_Pressure = 11
         legtypeArbitrary = 12
-        legtypeUnknownFwd = 13
+        ' An unknown-flow (variable) leg: SolveMod.57.vb takes types below it as known flows and
+        ' solves the rest, so it is legtypeVariable's number.
+        legtypeUnknownFwd = 0
         legtypePipeSumDependent = 14
         legtypeCombSumDependent = 15
         legtypePipe = 16

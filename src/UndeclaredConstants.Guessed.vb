@@ -167,9 +167,10 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const gJCT_STATUS_FULL_OPEN_COMPLETE_LIQ_PKG As Integer = 1
     Friend Const gJCT_STATUS_FULL_OPEN_COMPLETE_GAS_PKG As Integer = 2
 
-    ' First used in SolveMod.15.vb.
-    Friend Const NowDone As Integer = 0
-    Friend Const NotDone As Integer = 1
+    ' First used in SolveMod.15.vb. Done statuses are 1 and not-done 0 (SolveMod.7.vb sets and tests
+    ' LegDoneStatus 1/0 and JctDoneStatus as a Boolean).
+    Friend Const NowDone As Integer = 1
+    Friend Const NotDone As Integer = 0
 
     ' First used in Fluid_Mod.vb.
     Friend Const variabilityModeCodeChempakMixParent As Integer = 0
@@ -229,57 +230,63 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const modFrictionValue As Integer = 0
     Friend Const modFrictionE As Integer = 1
 
-    ' First used in SolveMod.31.vb.
-    Friend Const OutIndexToPressure1 As Integer = 0
-    Friend Const OutindexToAmbPress1 As Integer = 1
+    ' First used in SolveMod.31.vb. Junction output parameter numbers, as the program's API catalogue
+    ' gives them (APIParamJunctionCommonOutputEquivalentInternalId, AFTAPIParameters.7.vb: 1-6
+    ' pressures and losses, 7-11 grade lines and head loss (SolveMod.31.vb's Case 7 to 11), 12-16
+    ' temperatures, 17-21 enthalpies, 27-30 flows, 34-36 area, heat rate, elevation, 38 K, 43 cost,
+    ' 45-51 restriction values and outlet elevation, 54-58, 64-67, 69-70), matched by what each case
+    ' of SolveMod.31.vb computes and converts. The last seven have no catalogue number: numbered after
+    ' it (70), so they match none.
+    Friend Const OutIndexToPressure1 As Integer = 1
+    Friend Const OutindexToAmbPress1 As Integer = 64
     Friend Const OutIndexToPressure2 As Integer = 2
-    Friend Const OutindexToAmbPress2 As Integer = 3
-    Friend Const OutIndexToPressure3 As Integer = 4
-    Friend Const OutIndexToPressure4 As Integer = 5
-    Friend Const OutIndexToPressureDynamic As Integer = 6
-    Friend Const OutIndexToPressureDynamicOnly As Integer = 7
-    Friend Const OutIndexToInletTemperature As Integer = 8
-    Friend Const OutIndexToOutletTemperature As Integer = 9
-    Friend Const OutIndexToPipeInletTemperature As Integer = 10
-    Friend Const OutIndexToPipeOutletTemperature As Integer = 11
-    Friend Const OutindexToDeltaTemp As Integer = 12
-    Friend Const OutIndexToInletEnthalpy As Integer = 13
-    Friend Const OutIndexToOutletEnthalpy As Integer = 14
-    Friend Const OutIndexToPipeInletEnthalpy As Integer = 15
-    Friend Const OutIndexToPipeOutletEnthalpy As Integer = 16
-    Friend Const OutIndexToDeltaEnthalpyActual As Integer = 17
-    Friend Const OutIndexToMassFlow As Integer = 18
-    Friend Const OutIndexToVolumeflow As Integer = 19
-    Friend Const OutIndexToMassFlowThru As Integer = 20
-    Friend Const OutIndexToVolFlowThru As Integer = 21
-    Friend Const OutIndexToAreaVena As Integer = 22
-    Friend Const OutIndexToArea As Integer = 23
-    Friend Const OutIndexToElevation As Integer = 24
-    Friend Const OutIndexToLoss1 As Integer = 25
-    Friend Const OutIndexToEndSrcQuantity As Integer = 26
-    Friend Const OutIndexToNCmetric As Integer = 27
-    Friend Const OutindexToNcTemp As Integer = 28
-    Friend Const OutIndexToNCdeltah As Integer = 29
-    Friend Const OutindexToNChOutlet As Integer = 30
-    Friend Const OutindexToNxvelo As Integer = 31
-    Friend Const OutIndexToNC As Integer = 32
-    Friend Const OutindexToNCRoutAreaRatio As Integer = 33
-    Friend Const OutIndexToDeltaP As Integer = 34
-    Friend Const OutIndexToAccErr As Integer = 35
-    Friend Const OutIndexToDesignFactor As Integer = 36
-    Friend Const OutIndexToMassFlowAcc As Integer = 37
-    Friend Const OutIndexToVolFlowAcc As Integer = 38
-    Friend Const OutIndexToMassFlowThruAcc As Integer = 39
-    Friend Const OutIndexToVolFlowThruAcc As Integer = 40
-    Friend Const OutIndexToModelStatus As Integer = 41
-    Friend Const OutIndexToSolutionStatus As Integer = 42
-    Friend Const OutIndexToSpecialConditionSolver As Integer = 43
-    Friend Const OutIndexToJctState As Integer = 44
-    Friend Const OutIndexToValveType As Integer = 45
-    Friend Const OutIndexToFIP As Integer = 46
-    Friend Const OutIndexToLaminarNonNewtonian As Integer = 47
-    Friend Const OutIndexToSoundPowerLevel As Integer = 48
-    Friend Const OutIndexToExpansibility As Integer = 49
+    Friend Const OutindexToAmbPress2 As Integer = 65
+    Friend Const OutIndexToPressure3 As Integer = 3
+    Friend Const OutIndexToPressure4 As Integer = 4
+    Friend Const OutIndexToPressureDynamic As Integer = 5
+    Friend Const OutIndexToPressureDynamicOnly As Integer = 6
+    Friend Const OutIndexToInletTemperature As Integer = 12
+    Friend Const OutIndexToOutletTemperature As Integer = 13
+    Friend Const OutIndexToPipeInletTemperature As Integer = 14
+    Friend Const OutIndexToPipeOutletTemperature As Integer = 15
+    Friend Const OutindexToDeltaTemp As Integer = 16
+    Friend Const OutIndexToInletEnthalpy As Integer = 17
+    Friend Const OutIndexToOutletEnthalpy As Integer = 18
+    Friend Const OutIndexToPipeInletEnthalpy As Integer = 19
+    Friend Const OutIndexToPipeOutletEnthalpy As Integer = 20
+    Friend Const OutIndexToDeltaEnthalpyActual As Integer = 21
+    Friend Const OutIndexToMassFlow As Integer = 27
+    Friend Const OutIndexToVolumeflow As Integer = 28
+    Friend Const OutIndexToMassFlowThru As Integer = 29
+    Friend Const OutIndexToVolFlowThru As Integer = 30
+    Friend Const OutIndexToAreaVena As Integer = 35
+    Friend Const OutIndexToArea As Integer = 34
+    Friend Const OutIndexToElevation As Integer = 36
+    Friend Const OutIndexToLoss1 As Integer = 38
+    Friend Const OutIndexToEndSrcQuantity As Integer = 43
+    Friend Const OutIndexToNCmetric As Integer = 45
+    Friend Const OutindexToNcTemp As Integer = 46
+    Friend Const OutIndexToNCdeltah As Integer = 47
+    Friend Const OutindexToNChOutlet As Integer = 48
+    Friend Const OutindexToNxvelo As Integer = 49
+    Friend Const OutIndexToNC As Integer = 50
+    Friend Const OutindexToNCRoutAreaRatio As Integer = 51
+    Friend Const OutIndexToDeltaP As Integer = 71
+    Friend Const OutIndexToAccErr As Integer = 72
+    Friend Const OutIndexToDesignFactor As Integer = 54
+    Friend Const OutIndexToMassFlowAcc As Integer = 55
+    Friend Const OutIndexToVolFlowAcc As Integer = 56
+    Friend Const OutIndexToMassFlowThruAcc As Integer = 57
+    Friend Const OutIndexToVolFlowThruAcc As Integer = 58
+    Friend Const OutIndexToModelStatus As Integer = 73
+    Friend Const OutIndexToSolutionStatus As Integer = 74
+    Friend Const OutIndexToSpecialConditionSolver As Integer = 75
+    Friend Const OutIndexToJctState As Integer = 76
+    Friend Const OutIndexToValveType As Integer = 77
+    Friend Const OutIndexToFIP As Integer = 66
+    Friend Const OutIndexToLaminarNonNewtonian As Integer = 67
+    Friend Const OutIndexToSoundPowerLevel As Integer = 69
+    Friend Const OutIndexToExpansibility As Integer = 70
 
     ' First used in Junction_Mod.9.vb.
     Friend Const frmID_ModelData As Integer = 0

@@ -42,12 +42,16 @@ Friend NotInheritable Class IOFlowModule
     Public Enum JctSolStatusEnum
         jctstatusPressureKnownIn
     End Enum
+    ' Junction ModelStatus values (SolveMod.47.vb): 0 is open (every reset sets it), 1 closed (the same
+    ' special condition that closes legs here sets 1 in the selected-objects pass), 2 for special
+    ' condition 2 (analog junction there), 11 discarded in a transient ("jctstatus=11",
+    ' ControlValve.4.vb). The two with no stored value are numbered after 11, so they match none.
     Public Enum Mod_StatEnum
-        discardedByConvergeAid
-        discardedNotHere
-        statusPipeTJunction
-        discardedBySteadyStateAid
-        discardedInTransient
+        discardedByConvergeAid = 1
+        discardedNotHere = 12
+        statusPipeTJunction = 2
+        discardedBySteadyStateAid = 13
+        discardedInTransient = 11
     End Enum
     Public Enum ObjectTypeEnum
         otJctPresKnown = 4 ' compared with .JctType: JunctionTypeEnum numbers; 0 (None) = no such junction type here

@@ -2222,10 +2222,14 @@ Public Enum nomGeometryEnum
     nomGeomNoncylinder
 End Enum
 
-''' <summary>Used in SolveMod.48.vb.</summary>
+''' <summary>
+''' Used in SolveMod.48.vb, where a tolerance type (AS_ToleranceUC: 0 absolute, 1 relative, 2 either,
+''' 3 both) unequal to ValueInSystemUnits takes the absolute value and one unequal to NotUsed the
+''' relative value: 1 needs no absolute value, 0 no relative one.
+''' </summary>
 Public Enum eToleranceType
-    ValueInSystemUnits
-    NotUsed
+    ValueInSystemUnits = 1
+    NotUsed = 0
 End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
@@ -3976,9 +3980,13 @@ Public Enum TransientEventCodes
     MultiConditionCode
 End Enum
 
-''' <summary>Used in ComponentData.11.vb.</summary>
+''' <summary>
+''' Used in ComponentData.11.vb. The tolerance types of the tolerance panel (AS_ToleranceUC): 0 absolute,
+''' 1 relative, 2 either, 3 both. The defaults that use this member give only relative tolerances,
+''' which the panel's and ToleranceStatus's checks accept for type 1 alone.
+''' </summary>
 Public Enum ToleranceCriteriaEnum
-    Absolute
+    Absolute = 1
 End Enum
 
 ''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
@@ -4193,12 +4201,16 @@ Public Enum JuncObj
     CJE_ControlValve
 End Enum
 
-''' <summary>Used in SOLVE.Mod.vb.</summary>
+''' <summary>
+''' Used in SOLVE.Mod.vb, compared with a junction's ModelStatus, which is 0 when open and 1 to 5 or 11
+''' otherwise (SolveMod.47.vb, SolveMod.46.vb, SolveMod.63.vb); no code stores these statuses, so they
+''' are numbered after 11 (and IOFlowModule.Mod_StatEnum's 12 and 13) to match none.
+''' </summary>
 Public Enum JctModelStatus
-    jctMdlStsSourceFlow
-    jctMdlStsSingleSupply
-    jctMdlStsSingleDemand
-    jctMdlStsTank
+    jctMdlStsSourceFlow = 14
+    jctMdlStsSingleSupply = 15
+    jctMdlStsSingleDemand = 16
+    jctMdlStsTank = 17
 End Enum
 
 ''' <summary>Used in Pipe_Form.4.vb.</summary>
@@ -5033,10 +5045,10 @@ Public Enum CurveFitmodeEnum
     CurveFitCurve
 End Enum
 
-''' <summary>Used in SOLVMOD2.24.vb.</summary>
+''' <summary>Used in SOLVMOD2.24.vb, compared with Fluid.ViscosityCurveFitType: the fit codes of Fluid.vb, -3 polynomial and 2 x-y table (raw data, where viscosity is data column 2 and specific heat 3, as CP_Arrow reads).</summary>
 Public Enum CurveFitEquationType
-    Eml_Eqn
-    LogLog
+    Eml_Eqn = -3
+    LogLog = 2
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.11.vb.</summary>
@@ -5855,10 +5867,10 @@ Public Enum ExitTypeEnum
     pressureExit
 End Enum
 
-''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more.</summary>
+''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more. Each member's name ends in its number.</summary>
 Public Enum ErrorCode
-    REFPROP_Fluid_Files_Not_Found_5
-    REFPROP_Cannot_Be_Used_304
+    REFPROP_Fluid_Files_Not_Found_5 = 5
+    REFPROP_Cannot_Be_Used_304 = 304
 End Enum
 
 ''' <summary>Used in Pipe_Form.17.vb.</summary>
@@ -5934,10 +5946,10 @@ Public Enum CustomUnitsType
     Time = 24 ' unit family index (Units_Mod.9.vb)
 End Enum
 
-''' <summary>Used in SOLVMOD2.30.vb.</summary>
+''' <summary>Used in SOLVMOD2.30.vb, compared with Fluid.SpecificHeatCurveFitType: the fit codes of Fluid.vb, -3 polynomial and 2 x-y table (raw data).</summary>
 Public Enum CurveFitTypeCP
-    POLY
-    BRANDING
+    POLY = -3
+    BRANDING = 2
 End Enum
 
 ''' <summary>Used in FileIO_Mod.21.vb.</summary>
