@@ -54,10 +54,10 @@ Partial Module ComponentData
     Public Enum CVOptParametersEnum
         valvept_interval
     End Enum
-    ''' <summary>Used in SOLVMOD2.27.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.27.vb, compared with SystemData.DatabaseSource: 2 Chempak, 6 REFPROP (issue 24, item 1).</summary>
     Public Enum DatabaseMode
-        langChemPak
-        langRefProp
+        langChemPak = 2
+        langRefProp = 6
     End Enum
     ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
     Public Enum DataManagementConstants
@@ -104,12 +104,12 @@ Partial Module ComponentData
         ASME1967 = 4
         REFPROP = 6
     End Enum
-    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.30.vb, compared with SystemData.DatabaseSource: 1 standard library, 2 Chempak, 4 steam tables, 6 REFPROP (issue 24, item 1).</summary>
     Public Enum FluidDatabaseSource
-        STANDARD
-        CHEMPAK
-        ASME_STEAM
-        REFPROP
+        STANDARD = 1
+        CHEMPAK = 2
+        ASME_STEAM = 4
+        REFPROP = 6
     End Enum
     ''' <summary>Used in DesignAlert.vb.</summary>
     Public Enum forceSumOutputParams_HeaderOnly

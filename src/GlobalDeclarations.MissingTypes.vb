@@ -87,20 +87,24 @@ Partial Module GlobalDeclarations
         CurveFitType_Polynomial
         CurveFitType_Log
     End Enum
-    ''' <summary>Used in SOLVMOD2.4.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.4.vb, compared with SystemData.DatabaseSource: 1 is the standard fluid library (issue 24, item 1). Alliance_Fluid_Library keeps its guessed number.</summary>
     Public Enum DatabaseSource
-        AFT_Fluid_Library
-        Alliance_Fluid_Library
+        AFT_Fluid_Library = 1
+        Alliance_Fluid_Library = 1
     End Enum
-    ''' <summary>Used in SOLVMOD2.14.vb, SOLVMOD2.2.vb.</summary>
+    ''' <summary>
+    ''' Used in SOLVMOD2.14.vb, SOLVMOD2.2.vb. Z_Fluid (SOLVMOD2.2.vb) compares the last four with
+    ''' SystemData.DatabaseSource: 1 standard library, 2 Chempak, 4 steam tables, 6 REFPROP (issue 24,
+    ''' item 1). The AFT_SOLVER numbers are guesses, kept.
+    ''' </summary>
     Public Enum DatabaseSourceEnum
         AFT_SOLVER_Arrow
         AFT_SOLVER_Data
         AFT_SOLVER_Excel
-        DatabaseSourceProject
-        DatabaseSourceChempak
-        DatabaseSourceSteam
-        RefProp
+        DatabaseSourceProject = 1
+        DatabaseSourceChempak = 2
+        DatabaseSourceSteam = 4
+        RefProp = 6
     End Enum
     ''' <summary>Used in DBCustom_Mod.vb.</summary>
     Public Enum dbInputDataType

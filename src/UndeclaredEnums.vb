@@ -2385,13 +2385,13 @@ Public Enum exportTypesEnum
     exportDataTable
 End Enum
 
-''' <summary>Used in SOLVMOD2.26.vb.</summary>
+''' <summary>Used in SOLVMOD2.26.vb, compared with SystemData.DatabaseSource: 1 standard library (gamma from Cp and Rg), 2 and 3 Chempak (both set Chempak concentrations there), 4 steam tables, 6 REFPROP (issue 24, item 1).</summary>
 Public Enum enumProgramFluid
-    APP_FLUID_USER
-    APP_FLUID_AFT
-    APP_FLUID_STEAM
-    APP_FLUID_REFPROP
-    APP_FLUID_CHEMLIB
+    APP_FLUID_USER = 1
+    APP_FLUID_AFT = 2
+    APP_FLUID_STEAM = 4
+    APP_FLUID_REFPROP = 6
+    APP_FLUID_CHEMLIB = 3
 End Enum
 
 ''' <summary>Used in Output_Mod.7.vb, SolveMod.48.vb.</summary>
@@ -3678,17 +3678,21 @@ Public Enum FluidTypes
     CPRealGasMix
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.5.vb, AnalysisSetup_Form.9.vb, DBCustom_Mod.4.vb and 11 more.</summary>
+''' <summary>
+''' Used in SOLVMOD2.4.vb and DBManage_Fluid_Form.vb, compared with Fluid.FluidType, where 1 is a
+''' standard-library fluid (issue 24, item 1): the pure-fluid case of SOLVMOD2.4.vb (SingleFluid)
+''' is that type, as is AFTFluid. The other numbers are guesses, kept.
+''' </summary>
 Public Enum FluidType
-    bayerSolutionOrMEC
-    AFTFluid
-    LatestREFPROP
-    REFPROP
-    SingleFluid
-    MixedFluid
-    RealFluid
-    MixtureFraction
-    FlowAssurance
+    bayerSolutionOrMEC = 0
+    AFTFluid = 1
+    LatestREFPROP = 2
+    REFPROP = 3
+    SingleFluid = 1
+    MixedFluid = 5
+    RealFluid = 6
+    MixtureFraction = 7
+    FlowAssurance = 8
 End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
@@ -4386,13 +4390,19 @@ Public Enum controlTypeEnum
     CompressorControlSpeed
 End Enum
 
-''' <summary>Used in Output_Mod.2.vb, SOLVMOD2.2.vb, SOLVMOD2.28.vb and 4 more.</summary>
+''' <summary>
+''' Used in Output_Mod.2.vb, SOLVMOD2.2.vb, SOLVMOD2.28.vb and 4 more. GetProps_Cp_Gamma_Z_ASonic
+''' (SOLVMOD2.28.vb) compares its first four with SystemData.DatabaseSource: 1 standard library, 2
+''' Chempak, 4 steam tables, 6 REFPROP (issue 24, item 1); Z and UpdateSTPConditions (SOLVMOD2.vb)
+''' compare Custom_DataTables (the standard library's custom fluids, which Z_Fluid takes), CHEMPACK
+''' and NISTRefProp. The other numbers are guesses, kept.
+''' </summary>
 Public Enum DataBaseSourceEnum
-    dbsourceARROW
-    dbSourceAFT
-    DBSourceASME97
-    DBSourceCSLREFPROP
-    EngineeringEquationSolver
+    dbsourceARROW = 1
+    dbSourceAFT = 2
+    DBSourceASME97 = 4
+    DBSourceCSLREFPROP = 6
+    EngineeringEquationSolver = 4
     ChempakLibrary
     RefpropLibrary
     ASME
@@ -4402,10 +4412,10 @@ Public Enum DataBaseSourceEnum
     FromREFPROP
     FromNIST
     Custom_DataTables_XLSX
-    Custom_DataTables
-    CHEMPACK
-    NISTRefProp
-    datasourceProject
+    Custom_DataTables = 1
+    CHEMPACK = 2
+    NISTRefProp = 6
+    datasourceProject = 17
     datasourceSIM
     datasourceXML
     Chempak
@@ -4656,11 +4666,11 @@ Public Enum TankKnownParameters
     kLiquidLevelToBeCalculated
 End Enum
 
-''' <summary>Used in SOLVMOD2.7.vb.</summary>
+''' <summary>Used in SOLVMOD2.7.vb, compared with SystemData.DatabaseSource: 2 Chempak, 4 steam tables, 6 REFPROP (issue 24, item 1).</summary>
 Public Enum SystemGasPropertyAccessEnum
-    stm
-    refprop
-    chempak
+    stm = 4
+    refprop = 6
+    chempak = 2
 End Enum
 
 ''' <summary>Used in SolveMod.35.vb.</summary>
@@ -5612,10 +5622,10 @@ Public Enum PropStatusEnum
     defstatinvalid
 End Enum
 
-''' <summary>Used in SolveMod.15.vb.</summary>
+''' <summary>Used in SolveMod.15.vb, compared with Fluid.FluidType, where 2 and 3 are the Chempak fluid types (issue 24, item 1; Fluid.ParseData: 2 To 3 premix and parametric).</summary>
 Public Enum ProgType
-    ChilledWater
-    Glycol
+    ChilledWater = 2
+    Glycol = 3
 End Enum
 
 ''' <summary>Used in GraphData_Form.32.vb.</summary>
