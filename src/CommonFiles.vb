@@ -232,13 +232,14 @@ ErrorHandler:
             Path1 = RightX(Path1, DriveLen)
         End If
         ' find the last \
-        If Path1.Substring(Path1.Length - 1, 1) = "\" Then
+        If Path1.Substring(Path1.Length - 1, 1) = "\" Or Path1.Substring(Path1.Length - 1, 1) = IO.Path.DirectorySeparatorChar Then
             ' A trailing backslash is dropped first, so a folder path yields its parent:
             ' "C:\Proj\Sub\" gives "C:\Proj".
             Path1 = Path1.Substring(0, Path1.Length - 1)
         End If
         Slash = Path1.Length - 1
-        Do While Path1.Substring(Slash, 1) <> "\"
+        ' The system's own separator (a path the system hands back) splits as "\" does.
+        Do While Path1.Substring(Slash, 1) <> "\" And Path1.Substring(Slash, 1) <> IO.Path.DirectorySeparatorChar
             Slash = Slash - 1
             ' The search stops at index 0, so a path whose only backslash is at the start, or that
             ' has none, gives "\".

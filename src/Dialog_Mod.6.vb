@@ -396,7 +396,7 @@ Partial Module Dialog_Mod
             StrLen = FORMMDI.CMDialogSave.FileName.Length
             ProjectPathName = FORMMDI.CMDialogSave.FileName
             '  Store the file name in ProjectName
-            ProjectName = RightX(FORMMDI.CMDialogSave.FileName, InStrRev(FORMMDI.CMDialogSave.FileName, "\"))
+            ProjectName = GetFileNameOnly(FORMMDI.CMDialogSave.FileName)
 
             ' NumBackups is negated only for this save and lock, then restored to its original
             ' sign. Anything added between these lines must not leave early, or the setting stays

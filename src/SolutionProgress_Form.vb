@@ -473,11 +473,13 @@ Friend Class SolutionProgress_Form
     End Sub
 
     ''' <summary>
-    ''' Errors while disposing controls are ignored so closing always completes.
+    ''' Errors while disposing controls are ignored so closing always completes. A modal form is
+    ''' disposed by StartSolver once ShowDialog has returned: disposed while closing, its modal loop
+    ''' never ends.
     ''' </summary>
     Private Sub IterateForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            DisposeControls(Me)
+            If Not Modal Then DisposeControls(Me)
         Catch ex As Exception
 
         End Try

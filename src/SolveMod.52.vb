@@ -229,6 +229,7 @@ Partial Module SolveMod
 			SolverCancelFlag = .Cancelled
 			Cancel_Op = .Cancelled
 		End With
+		DisposeControls(FORMSolutionProgress)
 
 		If GeneralDebugFlag = gendebugEnum.gendebugModelRun Then WriteDebugLineToFile("Unloading the Solutions Progress form")
 

@@ -65,7 +65,7 @@ Partial Class TransientOutputFile
             End If
 
             With PipeOutputParams(i)
-                GetPipeOutputVars(PipeOutput, i, "", 0)
+                GetPipeOutputVars(PipeOutput, i, "", 0, ConvertUnits:=False)
                 For j As Integer = 1 To NumPipesInFile
                     If ASCIIFile Then
                         ' CSng narrows each Double to Single, so stored values keep only Single
@@ -87,7 +87,7 @@ Partial Class TransientOutputFile
             End If
 
             With JctOutputParams(i)
-                GetJctOutputVars(JctOutput, i, "", 0)
+                GetJctOutputVars(JctOutput, i, "", 0, ConvertUnits:=False)
                 For j As Integer = 1 To NumJctsInFile
                     If ASCIIFile Then
                         PrintLine(OutFileNum, CSng(JctOutput(j)))
@@ -109,7 +109,7 @@ Partial Class TransientOutputFile
                 End If
 
                 With PumpSumOutputParams(i)
-                    GetPumpSumOutputVars(NumPumpsInFile, PumpObjIndex, PumpSumOutput, i, "", 0, CorrectionsExist)
+                    GetPumpSumOutputVars(NumPumpsInFile, PumpObjIndex, PumpSumOutput, i, "", 0, CorrectionsExist, ConvertUnits:=False)
                     For j As Integer = 1 To NumPumpsInFile
                         If ASCIIFile Then
                             PrintLine(OutFileNum, CSng(PumpSumOutput(j)))
@@ -130,7 +130,7 @@ Partial Class TransientOutputFile
                 End If
 
                 With ValveSumOutputParams(i)
-                    GetValveSumOutputVars(NumValvesInFile, ValveObjIndex, ValveSumOutput, i, "", 0)
+                    GetValveSumOutputVars(NumValvesInFile, ValveObjIndex, ValveSumOutput, i, "", 0, ConvertUnits:=False)
                     For j As Integer = 1 To NumValvesInFile
                         If ASCIIFile Then
                             PrintLine(OutFileNum, CSng(ValveSumOutput(j)))
@@ -151,7 +151,7 @@ Partial Class TransientOutputFile
                 End If
 
                 With HexSumOutputParams(i)
-                    GetHexSumOutputVars(NumHexsInFile, HexObjIndex, HexSumOutput, i, "", 0)
+                    GetHexSumOutputVars(NumHexsInFile, HexObjIndex, HexSumOutput, i, "", 0, ConvertUnits:=False)
                     For j As Integer = 1 To NumHexsInFile
                         If ASCIIFile Then
                             PrintLine(OutFileNum, CSng(HexSumOutput(j)))
@@ -172,7 +172,7 @@ Partial Class TransientOutputFile
                 End If
 
                 With TankSumOutputParams(i)
-                    GetTankSumOutputVars(NumTanksInFile, TankObjIndex, TankSumOutput, i, "", 0)
+                    GetTankSumOutputVars(NumTanksInFile, TankObjIndex, TankSumOutput, i, "", 0, ConvertUnits:=False)
                     For j As Integer = 1 To NumTanksInFile
                         If ASCIIFile Then
                             PrintLine(OutFileNum, CSng(TankSumOutput(j)))
@@ -192,7 +192,7 @@ Partial Class TransientOutputFile
             End If
 
             With PipeHTOutputParams(i)
-                GetPipeHTOutputVars(PipeHTOutput, i, "", 0)
+                GetPipeHTOutputVars(PipeHTOutput, i, "", 0, ConvertUnits:=False)
                 For j As Integer = 1 To NumPipesInFile
                     If ASCIIFile Then
                         PrintLine(OutFileNum, CSng(PipeHTOutput(j)))
@@ -242,7 +242,7 @@ Partial Class TransientOutputFile
                     End If
 
                     With PipeOptOutputParams(i)
-                        GetPipeOptOutputVars(NumOptPipesInFile, OptPipeObjIndex, OptOutput, i, "", 0)
+                        GetPipeOptOutputVars(NumOptPipesInFile, OptPipeObjIndex, OptOutput, i, "", 0, ConvertUnits:=False)
                         For j As Integer = 1 To NumOptPipesInFile
                             If ASCIIFile Then
                                 PrintLine(OutFileNum, CSng(OptOutput(j)))

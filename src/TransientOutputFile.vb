@@ -29,7 +29,7 @@ Partial Friend Class TransientOutputFile
     ''' open on it before that dump is called.
     ''' </summary>
     Private OutFileNum As Integer      ' Need a unique file # for each time file is open
-    Private RecordLength As Integer     ' length of records in file.  Set during file open special to each file writing or reading
+    Private RecordLength As Integer = 4     ' length of records in file: every record is one Single (WriteRecord, ReadRecord)
     Private ASCIIFile As Boolean
 
     Friend ScenarioIndexForFile As Integer  ' index used for MultiScenario runs to show which scenario
@@ -215,19 +215,19 @@ Partial Friend Class TransientOutputFile
     ' Output file changes for version 8 -- to include Ax Points
     ' list of start rec for each time step
     Private NumAxPointParams As Integer     ' # of params for each Ax Pt.  keeping list so know how many to increment to get next Ax. Pt.
-    Private AxPointStartRecListByStep As List(Of List(Of Long))     ' start rec for each pipe with AxPoints by step and pipe.. ' list outside will be for each TransWH data step, inner list for each Pipe with Ax Points
-    Private NumPipeAxPointsByStep As List(Of List(Of Integer))   ' # of Ax Points for each pipe for each step
+    Private AxPointStartRecListByStep As New List(Of List(Of Long))     ' start rec for each pipe with AxPoints by step and pipe.. ' list outside will be for each TransWH data step, inner list for each Pipe with Ax Points
+    Private NumPipeAxPointsByStep As New List(Of List(Of Integer))   ' # of Ax Points for each pipe for each step
     Private OverallTotalAxPointRecs As Long        ' # of Ax Pt recs per step
-    Private AxPointsTotalRecOffsetForStep As List(Of Long)     ' total AxPoint recs for each pipe for each step to increment the start of each step from start rec of first pipe
+    Private AxPointsTotalRecOffsetForStep As New List(Of Long)     ' total AxPoint recs for each pipe for each step to increment the start of each step from start rec of first pipe
 
     'version 9 for gas bubbles
     Private NumGasBubParams As Integer
-    Private GasBubbleStartRecListByStep As List(Of List(Of Long))
-    Private NumGasBubblesByStep As List(Of Integer)
-    Private GasBubbleIDsByStep As List(Of List(Of Integer))
-    Private NumGasSegsByStep As List(Of List(Of Integer))
+    Private GasBubbleStartRecListByStep As New List(Of List(Of Long))
+    Private NumGasBubblesByStep As New List(Of Integer)
+    Private GasBubbleIDsByStep As New List(Of List(Of Integer))
+    Private NumGasSegsByStep As New List(Of List(Of Integer))
     Private OverallTotalGasBubbleRecs As Long
-    Private GasBubTotalRecOffsetForStep As List(Of Long)
+    Private GasBubTotalRecOffsetForStep As New List(Of Long)
 
     Private PipeStartRec() As Long
     Private JctStartRec() As Long
