@@ -56,8 +56,10 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in SOLVMOD2.27.vb.</summary>
     Public Enum DatabaseMode
-        langChemPak
-        langRefProp
+        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 2 Chempak, 6 REFPROP), by the routines
+        ' each branch calls (SOLVMOD2.27.vb:79-85).
+        langChemPak = 2
+        langRefProp = 6
     End Enum
     ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
     Public Enum DataManagementConstants
@@ -106,10 +108,11 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in SOLVMOD2.30.vb.</summary>
     Public Enum FluidDatabaseSource
-        STANDARD
-        CHEMPAK
-        ASME_STEAM
-        REFPROP
+        ' SystemData.DatabaseSource codes, as ComponentData.FluidDatabase above.
+        STANDARD = 1
+        CHEMPAK = 2
+        ASME_STEAM = 4
+        REFPROP = 6
     End Enum
     ''' <summary>Used in DesignAlert.vb.</summary>
     Public Enum forceSumOutputParams_HeaderOnly

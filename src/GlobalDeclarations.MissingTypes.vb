@@ -89,18 +89,24 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.4.vb.</summary>
     Public Enum DatabaseSource
-        AFT_Fluid_Library
-        Alliance_Fluid_Library
+        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard library, 2 Chempak): the
+        ' standard branch reads the project fluid's molecular weight; the other is the Chempak
+        ' test of SOLVMOD2.2.vb:474 ("Pipe = 0 And DatabaseSource = 2").
+        AFT_Fluid_Library = 1
+        Alliance_Fluid_Library = 2
     End Enum
     ''' <summary>Used in SOLVMOD2.14.vb, SOLVMOD2.2.vb.</summary>
     Public Enum DatabaseSourceEnum
-        AFT_SOLVER_Arrow
-        AFT_SOLVER_Data
-        AFT_SOLVER_Excel
-        DatabaseSourceProject
-        DatabaseSourceChempak
-        DatabaseSourceSteam
-        RefProp
+        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard, 2 and 3 Chempak, 4 steam, 6
+        ' REFPROP), by what each branch calls: Arrow the REFPROP composition routines, Data the
+        ' Chempak ones, Excel paired with Data for the concentrations as 3 is with 2.
+        AFT_SOLVER_Arrow = 6
+        AFT_SOLVER_Data = 2
+        AFT_SOLVER_Excel = 3
+        DatabaseSourceProject = 1
+        DatabaseSourceChempak = 2
+        DatabaseSourceSteam = 4
+        RefProp = 6
     End Enum
     ''' <summary>Used in DBCustom_Mod.vb.</summary>
     Public Enum dbInputDataType
@@ -197,12 +203,15 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
     Public Enum FluidDatabaseEnum
-        RENVEVIA_DATABASE
-        CHEMPAK
-        SSL_CHEMPAK_DEFAULT
-        NIST_REFPROP
-        SSL_NIST_DEFAULT
-        CREST
+        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb; the fluid panel's lists, AS_Fluid_GasUC.5.vb:
+        ' 1 standard, 2 and 3 Chempak, 4 steam tables, 6 and 7 REFPROP). The code uses each pair
+        ' only together; the second of each is taken to be the higher number.
+        RENVEVIA_DATABASE = 1
+        CHEMPAK = 2
+        SSL_CHEMPAK_DEFAULT = 3
+        NIST_REFPROP = 6
+        SSL_NIST_DEFAULT = 7
+        CREST = 4 ' shown as "ASME Steam Tables" (FluidPropertiesData.vb:624)
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidGammaSourceEnum
@@ -214,14 +223,18 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidLibrarySourceEnum
-        StandardChempak
-        Chempak
-        REFPROP
-        MultiREFPROP
+        ' SystemData.DatabaseSource codes: 2 and 3 Chempak, 6 and 7 REFPROP (as FluidDatabaseEnum);
+        ' the code tests each pair only together.
+        StandardChempak = 2
+        Chempak = 3
+        REFPROP = 6
+        MultiREFPROP = 7
     End Enum
     ''' <summary>Used in Pipe_Cls.20.vb.</summary>
     Public Enum FluidLiquidDBEnum
-        FluidDBAirWater
+        ' Pipe.AmbientFluidDB: the same default ambient fluid (AIR, REFPROP ID 2810321184) is
+        ' written with 6 in Pipe_Cls.6.vb:943; 6 is REFPROP (RefProp.vb:1728).
+        FluidDBAirWater = 6
     End Enum
     ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
     Public Enum FluidPropertiesEnum
@@ -232,14 +245,18 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidTypeEnum
-        Arrow
-        BayerLiquor
-        Steam
-        ChemPlant
-        StandardChempak
-        NISTREFPROP
-        MultiREFPROP
-        UserSpecified
+        ' Fluid.FluidType codes, the same numbers as the top-level FluidTypeEnum: the fluid panel
+        ' lists 0 user specified, 1 standard, 2 and 3 Chempak, 5 Bayer Liquor, 6 and 7 REFPROP
+        ' (AS_Fluid_GasUC.5.vb:20-135), 4 is steam (Fluid.vb:1269, Scenario.20.vb:64). The two
+        ' Chempak members are tested only together.
+        Arrow = 1
+        BayerLiquor = 5
+        Steam = 4
+        ChemPlant = 3
+        StandardChempak = 2
+        NISTREFPROP = 6
+        MultiREFPROP = 7
+        UserSpecified = 0
     End Enum
     ''' <summary>Used in FourQuadEntryInfo.vb.</summary>
     Public Enum FourQuadRatedConditionType

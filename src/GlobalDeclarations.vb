@@ -3838,9 +3838,9 @@ Friend Module GlobalDeclarations
         chempakUnavailable = 0
         chempakLoaded = 1
         chempakNotNeeded = 2
-        ' Names the code uses for which no stored value is known: numbered after the last
-        ' member, so they match no value stored or compared elsewhere.
-        ChempakStatusUnkown = 3
+        ' The status a failed Chempak licence leaves (CheckChempakAvailability sets 0), which the
+        ' load warning it names tests for (Scenario.6.vb:109; SolveMod.52.vb:65 tests 0).
+        ChempakStatusUnkown = 0
     End Enum
 
     Friend Enum copylevelCopyMeFromDataLevel

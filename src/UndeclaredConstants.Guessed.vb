@@ -172,7 +172,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const NotDone As Integer = 1
 
     ' First used in Fluid_Mod.vb.
-    Friend Const variabilityModeCodeChempakMixParent As Integer = 0
+    Friend Const variabilityModeCodeChempakMixParent As Integer = 3 ' "mixture (fluid type=3)", Fluid_Mod.vb:510
 
     ' First used in GSCGoal.vb.
     Friend Const PIPE_OBJECT As Integer = 0
@@ -598,7 +598,9 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in Scenario.6.vb.
     Friend Const NumValidationTabs As Integer = 0
-    Friend Const fltLibraryCP_Multi As Integer = 1
+    ' Fluid.FluidType 2 and 3 are the Chempak fluids (Fluid.vb:1265, AS_Fluid_GasUC.5.vb:53), 3 the
+    ' mixture (Fluid_Mod.vb:510); the code tests the two only together.
+    Friend Const fltLibraryCP_Multi As Integer = 3
     Friend Const fltLibraryCP_Fixed As Integer = 2
     Friend Const Groundtk As Integer = 3
 

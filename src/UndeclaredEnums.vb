@@ -2383,11 +2383,14 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
 Public Enum enumProgramFluid
-    APP_FLUID_USER
-    APP_FLUID_AFT
-    APP_FLUID_STEAM
-    APP_FLUID_REFPROP
-    APP_FLUID_CHEMLIB
+    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard, 2 and 3 Chempak, 4 steam, 6
+    ' REFPROP), by the routines each branch of SOLVMOD2.26.vb calls; CHEMLIB is paired with AFT
+    ' for the Chempak concentrations as 3 is with 2.
+    APP_FLUID_USER = 1
+    APP_FLUID_AFT = 2
+    APP_FLUID_STEAM = 4
+    APP_FLUID_REFPROP = 6
+    APP_FLUID_CHEMLIB = 3
 End Enum
 
 ''' <summary>Used in Output_Mod.7.vb, SolveMod.48.vb.</summary>
@@ -2666,17 +2669,21 @@ End Enum
 
 ''' <summary>Used in AFTAPIService.vb, Pipe_Cls.15.vb, RefProp.vb and 2 more.</summary>
 Public Enum FluidTypeEnum
-    RefPropFluid_SINGLE
-    RefpropFluid_MIXTURE
-    Mixture_1
-    User
-    Alias_Renamed
-    FluidTypeCHEMPAK_UserSupplied
-    FluidTypeCHEMPAK_Standard
-    FluidTypeNbsRefprop
-    FluidTypeNistRefprop
-    FluidTypeBayerLiquor
-    FluidTypeChempak
+    ' Fluid.FluidType codes, as GlobalDeclarations.FluidTypeEnum: 0 user specified, 1 standard, 2
+    ' and 3 Chempak (3 the mixture, Fluid_Mod.vb:510), 4 steam, 5 Bayer Liquor, 6 and 7 REFPROP
+    ' single and mixture (AS_Fluid_GasUC.5.vb lists; Fluid.vb:1265-1281 "2 To 3", "6 To 7
+    ' 'Refrigerant or Mix Refrigerant"). The code tests the two Chempak members only together.
+    RefPropFluid_SINGLE = 6
+    RefpropFluid_MIXTURE = 7
+    Mixture_1 = 7 ' tested with RefpropFluid_MIXTURE for the same REFPROP mixture (RefProp.vb:1661)
+    User = 0
+    Alias_Renamed = 0 ' a pipe's fluid type 0 with a name shows as an alias (Pipe_Cls.11.vb:257)
+    FluidTypeCHEMPAK_UserSupplied = 3
+    FluidTypeCHEMPAK_Standard = 2
+    FluidTypeNbsRefprop = 6
+    FluidTypeNistRefprop = 7
+    FluidTypeBayerLiquor = 5
+    FluidTypeChempak = 2
 End Enum
 
 ''' <summary>Used in Pump.10.vb.</summary>
@@ -2873,11 +2880,14 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.35.vb.</summary>
 Public Enum DatabaseSources
-    projectDatabase
-    UDF
-    internalDatabase
-    otsgDatabase
-    COOLprop
+    ' SystemData.DatabaseSource codes by what each branch does: project and COOLprop set the
+    ' Chempak concentrations (2 and 3), UDF the REFPROP STP conditions (6); the internal library
+    ' (1) and the steam tables (4) use every pure fluid, the sources SOLVMOD2.8.vb:56-62 checks.
+    projectDatabase = 2
+    UDF = 6
+    internalDatabase = 1
+    otsgDatabase = 4
+    COOLprop = 3
 End Enum
 
 ''' <summary>Used in AFTGraphFunctions.3.vb.</summary>
@@ -3672,8 +3682,9 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.5.vb, AnalysisSetup_Form.9.vb, DBCustom_Mod.4.vb and 11 more.</summary>
 Public Enum FluidType
-    bayerSolutionOrMEC
-    AFTFluid
+    bayerSolutionOrMEC = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.5.vb:115)
+    AFTFluid = 1 ' a new Fluid's type (Fluid.vb:1518), which DBManage_Fluid_Form.vb:94 takes on
+    ' Guessed from here on: no code shows which fluid types these are.
     LatestREFPROP
     REFPROP
     SingleFluid
@@ -4260,22 +4271,24 @@ End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum Databases
-    DynamicGasMixing
-    [Default]
+    ' SystemData.DatabaseSource codes that mix gases with the concentration balance, tested as a
+    ' pair like "(2 Or 3) And ConcentrationBalance" (SolveMod.11.vb:124).
+    DynamicGasMixing = 2
+    [Default] = 3
 End Enum
 
 ''' <summary>Used in Fluid_Mod.vb, Insulation.vb.</summary>
 Public Enum DatabaseEnum
     InsulationIndex
     InsulSectionIndex
-    DatabaseChempak
-    DatabaseREFPROP
+    DatabaseChempak = 2 ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 2 Chempak, 6 REFPROP)
+    DatabaseREFPROP = 6
 End Enum
 
 ''' <summary>Used in DBCustom_Mod.3.vb, SolveMod_InitialGuess.vb.</summary>
 Public Enum DBSourceEnum
-    RefProp
-    PPDS
+    RefProp = 6 ' SystemData.DatabaseSource: 6 REFPROP (SOLVMOD2.5.vb), as the composition call shows
+    PPDS = 1 ' guessed: no code shows which source this is
     edUserEditableDatabase
 End Enum
 
@@ -4372,28 +4385,33 @@ End Enum
 
 ''' <summary>Used in Output_Mod.2.vb, SOLVMOD2.2.vb, SOLVMOD2.28.vb and 4 more.</summary>
 Public Enum DataBaseSourceEnum
-    dbsourceARROW
-    dbSourceAFT
-    DBSourceASME97
-    DBSourceCSLREFPROP
-    EngineeringEquationSolver
-    ChempakLibrary
-    RefpropLibrary
-    ASME
-    DatabaseSourceChempak
-    DatabaseSourceFlo
-    RefProp
-    FromREFPROP
-    FromNIST
-    Custom_DataTables_XLSX
-    Custom_DataTables
-    CHEMPACK
-    NISTRefProp
-    datasourceProject
-    datasourceSIM
-    datasourceXML
-    Chempak
-    RawDataSet
+    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard library, 2 and 3 Chempak, 4
+    ' steam tables, 6 and 7 REFPROP), each member by what its branch calls or shows.
+    dbsourceARROW = 1
+    dbSourceAFT = 2
+    DBSourceASME97 = 4
+    DBSourceCSLREFPROP = 6
+    EngineeringEquationSolver = 1 ' shown as the "Standard" library with its state model
+    ChempakLibrary = 2
+    RefpropLibrary = 6
+    ASME = 4
+    DatabaseSourceChempak = 2
+    DatabaseSourceFlo = 3 ' paired with Chempak for the concentrations, as 3 is with 2
+    RefProp = 6
+    FromREFPROP = 6
+    FromNIST = 7 ' the other REFPROP code (SOLVMOD2.5.vb:63); which of the two is 7 is not shown
+    ' The two branches of SOLVMOD2.vb that call Z_Fluid, which serves 1 and 4; both do the same,
+    ' so which is 1 is not shown.
+    Custom_DataTables_XLSX = 1
+    Custom_DataTables = 4
+    CHEMPACK = 2
+    NISTRefProp = 6
+    ' Guessed: no code shows which sources these are (numbered past the real codes).
+    datasourceProject = 17
+    datasourceSIM = 18
+    datasourceXML = 19
+    Chempak = 2
+    RawDataSet = 21 ' guessed: no code writes this Pipe.AmbientFluidDB value
 End Enum
 
 ''' <summary>Used in HeatExchanger_Form.3.vb, Pipe_Cls.2.vb, SizingSummary_Form.5.vb.</summary>
@@ -4642,9 +4660,10 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.7.vb.</summary>
 Public Enum SystemGasPropertyAccessEnum
-    stm
-    refprop
-    chempak
+    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 2 Chempak, 4 steam, 6 REFPROP).
+    stm = 4
+    refprop = 6
+    chempak = 2
 End Enum
 
 ''' <summary>Used in SolveMod.35.vb.</summary>
@@ -5932,8 +5951,10 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.30.vb.</summary>
 Public Enum CurveFitTypeCP
-    POLY
-    BRANDING
+    ' Fluid.SpecificHeatCurveFitType codes (curvefittypeEnums): -3 the fluid polynomial, 2 the raw
+    ' data interpolation that Fluid.vb:1673 also reads from RawDataSet.
+    POLY = -3
+    BRANDING = 2
 End Enum
 
 ''' <summary>Used in FileIO_Mod.21.vb.</summary>
@@ -6646,7 +6667,7 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.6.vb.</summary>
 Public Enum SystemDatabaseSource
-    ChemPak
+    ChemPak = 2 ' SystemData.DatabaseSource: 2 Chempak (SOLVMOD2.5.vb)
 End Enum
 
 ''' <summary>Used in SolveMod.66.vb.</summary>
@@ -6851,7 +6872,9 @@ End Enum
 
 ''' <summary>Used in ComponentData.11.vb.</summary>
 Public Enum PresetFluidTypeEnum
-    fluidCustom
+    ' Fluid.FluidType of the "None" fluid a model starts with: the model file reader sets the same
+    ' placeholder with type 1, the standard library's (Scenario.20.vb:68).
+    fluidCustom = 1
 End Enum
 
 ''' <summary>Used in SOLVMOD2.18.vb.</summary>
@@ -7124,8 +7147,10 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.3.vb, RefProp.vb.</summary>
 Public Enum FluidDatabaseSource
-    REFPROP_SOURCE_8
-    REFPROP_SOURCE_10
+    ' SystemData.DatabaseSource and Pipe.AmbientFluidDB: 6 and 7 are REFPROP (SOLVMOD2.5.vb:63);
+    ' the ambient air is written with 6 (Pipe_Cls.6.vb:943). That 10 is 7 is not shown.
+    REFPROP_SOURCE_8 = 6
+    REFPROP_SOURCE_10 = 7
 End Enum
 
 ''' <summary>Used in DesignNotebook.vb.</summary>
@@ -7135,7 +7160,7 @@ End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
 Public Enum FluidCanteraObjectIdx
-    BayerLiquor
+    BayerLiquor = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.5.vb:115)
 End Enum
 
 ''' <summary>Used in SOLVE.Mod.vb.</summary>
@@ -7428,7 +7453,7 @@ End Enum
 
 ''' <summary>Used in Chempak.7.vb.</summary>
 Public Enum AFT_Fluid_Database
-    DBase_CP2015
+    DBase_CP2015 = 2 ' SystemData.DatabaseSource: 2 Chempak (SOLVMOD2.5.vb:345)
 End Enum
 
 ''' <summary>Used in SOLVMOD2.35.vb.</summary>

@@ -1,0 +1,43 @@
+''' <summary>
+''' The codes the solver reads are the ones the model, the fluid panel and the model file write
+''' (issue 24): fluid library source and fluid type, junction types, pipe ends, a new model's
+''' defaults. Tests begin behind the licence check (ProgramStart).
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class EnumNumbersTests
+
+    <TearDown>
+    Public Sub NewModelAfter()
+        IgnoreTPLimits = False
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        FORMMDI.MNU_FileNew()
+    End Sub
+
+    ''' <summary>One project fluid of the given library, as the fluid panel's transfer makes it.</summary>
+    Private Shared Sub SetProjectFluid(ByVal Library As FluidDatabase, ByVal Name As String)
+        With ComponentData.SystemData
+            .NumberOfProjectFluids = 1
+            ReDim .ProjectFluid(1)
+            .ProjectFluid(1) = New Fluid With {.FluidName = Name, .FluidType = Library}
+            .DatabaseSource = Library
+        End With
+    End Sub
+
+    ' A standard-library fluid as the fluid panel sets it (AS_Fluid_GasUC.2.vb: DatabaseSource and
+    ' FluidType from FluidDatabase.AFTStandard), its data set up by the program's own routine for
+    ' a fixed-Z air (SetupDemoFluidProps): the solver's compressibility is that Z and its specific
+    ' heat the fluid's polynomial, not the Chempak or default branches.
+    <Test>
+    Public Sub StandardLibraryFluidGivesItsOwnZAndSpecificHeat()
+        StartBehindLicenceCheck()
+        SetProjectFluid(FluidDatabase.AFTStandard, "Air")
+        ComponentData.SystemData.ProjectFluid(1).SpecificHeatCurveFitType = curvefittypeEnums.curvefittypePolynomialFluid
+        IgnoreTPLimits = True
+        NumberOfPureFluids = 1
+        DimArraysToNumFluids()
+        SetupDemoFluidProps()
+        Assert.That(Z_Fluid(1, 100.0, 530.0, 1.0), [Is].EqualTo(0.7).Within(0.000001))
+        Assert.That(CP_Arrow(1, 530.0, 100.0), [Is].EqualTo(0.23878 + 0.000015376 * 530.0).Within(0.000001))
+    End Sub
+
+End Class
