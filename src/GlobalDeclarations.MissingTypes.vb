@@ -735,6 +735,6 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Scenario.19.vb.</summary>
     Public Enum vproperty
-        sngVariableProperty
+        sngVariableProperty = 1 ' SystemData.VariableProperties 1, fluidVariablePropertiesVariable
     End Enum
 End Module

@@ -4144,12 +4144,14 @@ Friend Module GlobalDeclarations
         fluidPropertyPowerLawK = 10
         fluidPropertyPowerLawN = 11
         fluidPropertyMax = 11
+        ' SystemData.VariableProperties, read under this name in ComponentData.14.vb:118: the codes of
+        ' fluidVariablePropertiesEnum.
+        ConstantProps = 0
+        VariableProps = 1
+        HeatXferSinglePhase = 2
+        HeatXferMultiPhase = 3
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
-        ConstantProps = 12
-        VariableProps = 13
-        HeatXferSinglePhase = 14
-        HeatXferMultiPhase = 15
         Pressure_EnthalpyProperty = 16
         Pressure_DensityProperty = 17
         fluidPropertyRank = 18

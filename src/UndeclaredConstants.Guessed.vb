@@ -94,7 +94,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const NumUnitFamilies As Integer = 45 ' unit families 0 (Length) to 44 (Sound Power Level)
 
     ' First used in ComponentData.11.vb.
-    Friend Const UnitTypesLastItem As Integer = 0
+    Friend Const UnitTypesLastItem As Integer = 44 ' the last unit family: PreferredUnits(44) (ComponentData.17.vb:156), NumUnitFamilies - 1
 
     ' First used in Workspace_Mod.10.vb.
     Friend Const AllwaysSearchByIndex As Integer = 0

@@ -2777,11 +2777,14 @@ End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb, Pipe_Form.4.vb, Pump_Form.20.vb and 1 more.</summary>
 Public Enum VariablePropertiesEnum
-    PropertiesConstant
-    PropertiesFunctionPT
-    PropertiesFunctionH
-    CONSTANT_PROPERTIES
-    PropertiesVariable
+    ' SystemData.VariableProperties, the codes of fluidVariablePropertiesEnum: 0 constant
+    ' (Pipe_Cls.23.vb:144), 1 variable, where the density comes from the upstream pipe
+    ' (Pipe_Cls.23.vb:160, Pump.23.vb:526), 2 and 3 heat transfer with one or several fluids.
+    PropertiesConstant = 0
+    PropertiesFunctionPT = 1 ' tested with FunctionH for "variable fluid properties"; which is 1 is not shown
+    PropertiesFunctionH = 2
+    CONSTANT_PROPERTIES = 0
+    PropertiesVariable = 1
 End Enum
 
 ''' <summary>Used in ComponentData.18.vb, HeatExchanger.11.vb, HeatExchanger.2.vb and 16 more.</summary>
@@ -5422,7 +5425,7 @@ End Enum
 
 ''' <summary>Used in ComponentData.13.VB, ComponentData.14.vb, Pump_Form.18.vb.</summary>
 Public Enum VariableProperties
-    tpgVariablePropertyDensity
+    tpgVariablePropertyDensity = 1 ' SystemData.VariableProperties 1: density from the upstream pipe (Pump_Form.20.vb:157)
 End Enum
 
 ''' <summary>Used in ReliefValve.12.vb.</summary>
@@ -6217,7 +6220,7 @@ End Enum
 
 ''' <summary>Used in MDI_Form.14.vb.</summary>
 Public Enum varPrpsEnum
-    ONE_VAR_ENABLED
+    ONE_VAR_ENABLED = 1 ' SystemData.VariableProperties 1 and up vary the properties (fluidVariablePropertiesEnum)
 End Enum
 
 ''' <summary>Used in Graphics.8.vb.</summary>
@@ -6551,13 +6554,14 @@ End Enum
 
 ''' <summary>Used in Solver3.vb.</summary>
 Public Enum VariableTypes
-    VarPropType
-    ConstantPropType
+    ' SystemData.VariableProperties codes (fluidVariablePropertiesEnum): 1 variable, 0 constant.
+    VarPropType = 1
+    ConstantPropType = 0
 End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
 Public Enum VariablePropertyOption
-    VariableDensity
+    VariableDensity = 1 ' SystemData.VariableProperties 1: density from the upstream pipe (Pump_Form.20.vb:157)
 End Enum
 
 ''' <summary>Used in SolveMod.8.vb.</summary>
@@ -7328,7 +7332,7 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.4.vb.</summary>
 Public Enum ConstantDensityEnum
-    CONSTANT_DENSITY
+    CONSTANT_DENSITY = -1 ' SystemData.ConstantDensity is True, -1, for constant density (ExcelExportManager.7.vb:33, MDI_Form.14.vb:457)
 End Enum
 
 ''' <summary>Used in Junction_Mod.13.vb.</summary>
@@ -7394,7 +7398,7 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.4.vb.</summary>
 Public Enum ChempakPhaseEnum
-    LIQUID
+    LIQUID = 0 ' SystemData.ChempakPhase is tested against phaseEnum.phaseSaturatedLiquid (0) for a liquid (Fluid_Mod.vb:315)
 End Enum
 
 ''' <summary>Used in SolveMod.61.vb.</summary>

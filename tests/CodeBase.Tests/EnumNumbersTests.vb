@@ -40,4 +40,17 @@ Public Class EnumNumbersTests
         Assert.That(CP_Arrow(1, 530.0, 100.0), [Is].EqualTo(0.23878 + 0.000015376 * 530.0).Within(0.000001))
     End Sub
 
+    ' File > New (tb_File_new through Command_Click) starts a model with constant fluid
+    ' properties and with every unit family's preferred unit filled in (LoadUnitPrefDefaults).
+    <Test>
+    Public Sub NewModelStartsWithConstantPropertiesAndPreferredUnits()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(ComponentData.SystemData.VariableProperties, [Is].EqualTo(CInt(fluidVariablePropertiesEnum.fluidVariablePropertiesConstant)))
+        Assert.That(ComponentData.ParameterData.PreferredUnits(44), [Is].Not.Empty)
+    End Sub
+
 End Class
