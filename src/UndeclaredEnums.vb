@@ -2261,16 +2261,20 @@ End Enum
 
 ''' <summary>Used in Scenario.10.vb.</summary>
 Public Enum PropertiesType
-    sysprop
-    settings
-    output
-    transientctrl
-    OptCtrl
-    DBConnection
-    VRControl
-    GSCControl
-    CostSettings
-    ExcelExportApply
+    ' The section numbers each reader passes to SendDataToReadMod: BuildSettings 0,
+    ' BuildOutputDataAndJctDeltas 1, BuildSysProps_Arrow 2, BuildOptCtrl 4,
+    ' BuildTransientControlData 5, BuildDBConnects -1, BuildVRControl -2, BuildGSCCtrl -3,
+    ' BuildCostSettings -4, the Excel export items -5 (Scenario.22.vb:450).
+    sysprop = 2
+    settings = 0
+    output = 1
+    transientctrl = 5
+    OptCtrl = 4
+    DBConnection = -1
+    VRControl = -2
+    GSCControl = -3
+    CostSettings = -4
+    ExcelExportApply = -5
 End Enum
 
 ''' <summary>Used in PrimaryWindowTools.4.vb.</summary>

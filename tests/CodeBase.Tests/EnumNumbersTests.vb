@@ -40,6 +40,22 @@ Public Class EnumNumbersTests
         Assert.That(CP_Arrow(1, 530.0, 100.0), [Is].EqualTo(0.23878 + 0.000015376 * 530.0).Within(0.000001))
     End Sub
 
+    ' A scenario whose fluid the fluid panel set to Chempak is loaded only after the Chempak
+    ' licence check (Scenario.LoadScenario): with no Chempak licence here the load is refused
+    ' with its warning. A REFPROP fluid is not taken for a Chempak one.
+    <Test>
+    Public Sub ChempakFluidIsCheckedForItsLicenceOnLoad()
+        StartBehindLicenceCheck()
+        SetProjectFluid(FluidDatabase.RefProp, "Methane")
+        Assert.That(IsAChempakFluidUsed(ComponentData.SystemData), [Is].False)
+        Assert.That(IsARefpropFluidUsed(ComponentData.SystemData), [Is].True)
+        SetProjectFluid(FluidDatabase.Chempak, "Methane")
+        ComponentData.ScenarioMgr.UpdateCurrentScenario(True)
+        Dim Log = RunWithDialogs(Sub() ComponentData.ScenarioMgr.SetScenario(ComponentData.ScenarioMgr.CurrentPathName))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, Has.Some.Contains("uses the Chempak fluid library"))
+    End Sub
+
     ' File > New (tb_File_new through Command_Click) starts a model with constant fluid
     ' properties and with every unit family's preferred unit filled in (LoadUnitPrefDefaults).
     <Test>
