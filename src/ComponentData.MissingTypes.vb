@@ -14,24 +14,30 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in GraphData_Form.15.vb, SOLVMOD2.vb, SizingDesignRequirements_UC.9.vb.</summary>
     Public Enum componentTypeEnum
-        eJCT_REGULATOR
+        ' JctType codes and NumberOfComponentTypes indices: JunctionTypeEnum's numbers, by the data
+        ' each use reads (the JctControlValve list, JPump, JSpray, JReliefValve; the boundary
+        ' junctions of GraphData_Form.15.vb:382, the tank being the program's reservoir).
+        eJCT_CONTROL_VALVE = 9
+        eJCT_PUMP_ADV_SYS = 17
+        eJCT_ASSIGNED_PRESSURE = 4
+        eJCT_RESERVOIR = 2
+        ComponentType_Spray = 16
+        ComponentType_ReliefValve = 21
+        PumpComponentType = 17
+        ControlValveComponentType = 9
+        ' Guessed: no junction type here; past MaxJctType (29), so they match none.
+        eJCT_REGULATOR = 30
         eJCT_PUMP_REGULATOR
-        eJCT_CONTROL_VALVE
-        eJCT_PUMP_ADV_SYS
-        eJCT_ASSIGNED_PRESSURE
         eJCT_TANK_SIMPLE
-        eJCT_RESERVOIR
         eJCT_SINK
-        ComponentType_Spray
-        ComponentType_ReliefValve
-        PumpComponentType
-        ControlValveComponentType
     End Enum
     ''' <summary>Used in SolveMod.76.vb.</summary>
     Public Enum CompTypeEnum
-        Compressor
-        Pump
-        ControlValve
+        ' NumberOfComponentTypes indices (JunctionTypeEnum): the pump junction is the compressor
+        ' here (SOLVMOD2.12.vb:178), the control valves are read from JctControlValve.
+        Compressor = 17
+        Pump = 17
+        ControlValve = 9
     End Enum
     ''' <summary>Used in SOLVMOD2.30.vb.</summary>
     Public Enum ConnectionEndEnum

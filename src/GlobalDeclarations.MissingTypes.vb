@@ -137,7 +137,7 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Pipe_Cls.4.vb.</summary>
     Public Enum eJctType
-        jctPump
+        jctPump = 17 ' JctType: JunctionTypeEnum.PUMP
     End Enum
     ''' <summary>Used in Workspace_Mod.5.vb.</summary>
     Public Enum enumModelStatus
@@ -302,34 +302,59 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Workspace_Mod.3.vb.</summary>
     Public Enum JctEnumeration
-        junctionPump
-        junctionValve
-        junctionHeatExchanger
-        junctionTank
-        junctionRegulator
-        junctionCheckValve
+        ' JctType codes (JunctionTypeEnum) of the junctions a Kbase selection takes.
+        junctionPump = 17
+        junctionValve = 8
+        junctionHeatExchanger = 15
+        junctionTank = 2
+        junctionRegulator = 30 ' guessed: no regulator junction type here; past MaxJctType, matches none
+        junctionCheckValve = 10
     End Enum
     ''' <summary>Used in DBCreate_Cost_Form.6.vb, DesignAlertMgr_Cls.vb, ExcelExportManager.8.vb, SOLVMOD2.14.vb ….</summary>
     Public Enum jcttypeEnum
-        JctNone
-        JctTypeConventionalControlValve
-        JctTypeCentPump
-        FLOWJUNCTION
-        SEPARATOR
-        BRANCHJUNCTION
-        EXITJUNCTION
-        VALVETYPE
-        JctTankType
-        JctConnectionType
-        JctBoundedFlowType
-        JctBoundedPressureType
+        ' JctObj().JctType codes, JunctionTypeEnum's numbers, each chosen by the junction data its
+        ' branch reads (SolveMod.78.vb: JTank, JFlowKnown, JPresKnown, JValve, JControlValve,
+        ' JCheckValve, JHeatExch, JSpray, JPump, JReliefValve, JThreeWayValve; SOLVMOD2.14.vb: the
+        ' branch's FlowJct, the exit's JPresKnown and the flow junction's JTank temperature, the
+        ' separator's JSeparator; Scenario.vb:515 JValve; the summaries' counts,
+        ' DesignAlertMgr_Form.4.vb:27-33).
+        JctNone = 0
+        JctTypeConventionalControlValve = 9
+        JctTypeCentPump = 17
+        FLOWJUNCTION = 2
+        SEPARATOR = 26
+        BRANCHJUNCTION = 1
+        EXITJUNCTION = 4
+        VALVETYPE = 8
+        JctTankType = 2
+        JctBoundedFlowType = 3
+        JctBoundedPressureType = 4
+        JctValve = 8
+        JctControlValve = 9
+        JctCheckValve = 10
+        JctHeatExchanger = 15
+        JctSpray = 16
+        JctPump = 17
+        JctReliefValve = 21
+        JctThreeWayValve = 27
+        PumpJctType = 17
+        HexJctType = 15
+        TankJctType = 2
+        jtypeValveRV = 27 ' the valve whose third pipe the reverse direction names (ExcelExportManager.8.vb:168)
+        ' The valve summary's five kinds, tested only together (DesignAlertMgr_Cls.vb:922): the five
+        ' valve junction types; which name is which is not shown.
+        ASOVJctType = 8
+        GSOVJctType = 9
+        RPRVJctType = 21
+        SCJctType = 10
+        SCRVJctType = 27
+        ' Guessed: junction kinds of no junction type here (their Case in SolveMod.78.vb is empty),
+        ' numbered past MaxJctType (29) so that they match no stored JctType.
+        JctConnectionType = 30
         JctManifold
         JctTwoPhase_OBSOLETE
         JctOutlet
         JctMFJ
-        JctValve
-        JctControlValve
-        JctCheckValve
         JctAccumulator
         JctJFTank
         JctFixedVentArea
@@ -337,27 +362,13 @@ Partial Module GlobalDeclarations
         JctTurbineTapZone
         JctRegulator
         JctOilAFE
-        JctHeatExchanger
-        JctSpray
-        JctPump
         JctCalc
         JctReference
         JctSource
         JctPCV
-        JctReliefValve
-        JctThreeWayValve
         JctIgnore
         JctFanDrum
         JctFlowSplit
-        PumpJctType
-        ASOVJctType
-        GSOVJctType
-        RPRVJctType
-        SCJctType
-        SCRVJctType
-        HexJctType
-        TankJctType
-        jtypeValveRV
     End Enum
     ''' <summary>Used in Branch_Form.6.vb.</summary>
     Public Enum junctionEventTabsEnum
@@ -383,8 +394,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.13.vb, TeeWye_Form.4.vb.</summary>
     Public Enum JunctionType
-        Heat_Exchanger
-        jctTeeWye
+        Heat_Exchanger = 15 ' JctType: JunctionTypeEnum.HEAT_EXCH (its pipes 1 and 2 are the hot and cold legs)
+        jctTeeWye = 7 ' the type the tee/wye form initialises (TeeWye_Form.4.vb:414): TEE_AND_WYE
     End Enum
     ''' <summary>Used in Valve_Form.20.vb.</summary>
     Public Enum JunctLossTypeEnum
@@ -438,8 +449,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Optimization_Mod.3.vb.</summary>
     Public Enum objJunctionType
-        jctFlowControlPump
-        jctFlowControlValve
+        jctFlowControlPump = 17 ' JctType codes by the data read (Optimization_Mod.3.vb:300): JPump, JControlValve
+        jctFlowControlValve = 9
     End Enum
     ''' <summary>Used in SOLVMOD2.14.vb.</summary>
     Public Enum OpenLegTypeEnum
@@ -671,13 +682,16 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.12.vb.</summary>
     Public Enum TypeOfJctEnum
-        ePump
-        eControlValve
-        eNormalJct
-        eElevationChange
-        eSpray
-        eTank
-        ePressureControl
+        ' JctType codes (JunctionTypeEnum), by the data each branch of SOLVMOD2.12.vb reads: JPump,
+        ' JControlValve, JSpray; the normal junction's own FlowJct is the branch's; the tank and the
+        ' pressure-setting junction end a leg whose flow summation cannot fix.
+        ePump = 17
+        eControlValve = 9
+        eNormalJct = 1
+        eElevationChange = 30 ' guessed: no junction type here; past MaxJctType, matches none
+        eSpray = 16
+        eTank = 2
+        ePressureControl = 4
     End Enum
     ''' <summary>Used in Pump_Form.16.vb.</summary>
     Public Enum types

@@ -2681,8 +2681,8 @@ Friend Module GlobalDeclarations
         Control = 57
         ValveCurveCdA = 58
         FLOWSECTION = 59
-        EXITJUNCTION = 60
-        FLOWJUNCTION = 61
+        EXITJUNCTION = PRESSURE_KNOWN ' reads JPresKnown (SOLVMOD2.14.vb:496), as GlobalDeclarations.jcttypeEnum
+        FLOWJUNCTION = TANK ' reads JTank (SOLVMOD2.14.vb:498), as GlobalDeclarations.jcttypeEnum
         [Exit] = 62
         NoJunc = 63
         jHose = 64

@@ -29,11 +29,12 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in SolveMod.16.vb.</summary>
     Public Enum jcJunctionKind
-        jcPump
-        jcCheckValve
-        jcReliefValve
-        jcControlValve
-        jcValve
+        ' JctType codes (JunctionTypeEnum), by the data each branch reads (SolveMod.16.vb:214-391).
+        jcPump = 17
+        jcCheckValve = 10
+        jcReliefValve = 21
+        jcControlValve = 9
+        jcValve = 8
     End Enum
     ''' <summary>Used in SolveMod.16.vb.</summary>
     Public Enum jcSummaryEnum
@@ -41,19 +42,22 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in SolveMod.29.vb, SolveMod.62.vb.</summary>
     Public Enum jcttypeEnum
-        jctSpray
-        jctRVent
-        jctCtrlVlv
-        jctSpecPt
-        jcttypeClosedValve
-        jcttypeControlValve
-        jcttypeReliefValve
-        jcttypeFlowPressureKnown
-        jcttypePump
+        ' JctType codes (JunctionTypeEnum), by the data each branch reads (SolveMod.29.vb: JSpray,
+        ' JReliefValve, the control valve's K; SolveMod.62.vb: the check valve's "closed" message,
+        ' JControlValve, JReliefValve, JFlowKnown, the pump's controls).
+        jctSpray = 16
+        jctRVent = 21
+        jctCtrlVlv = 9
+        jctSpecPt = 30 ' guessed: no junction type here; past MaxJctType, matches none
+        jcttypeClosedValve = 10
+        jcttypeControlValve = 9
+        jcttypeReliefValve = 21
+        jcttypeFlowPressureKnown = 3
+        jcttypePump = 17
     End Enum
     ''' <summary>Used in SolveMod.38.vb.</summary>
     Public Enum JctTypeKey
-        PumpJct
+        PumpJct = 17 ' JctType: JunctionTypeEnum.PUMP (the routine reads JPump)
     End Enum
     ''' <summary>Used in SolveMod.29.vb.</summary>
     Public Enum jctTYTypes
@@ -114,9 +118,9 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in SOLVMOD2.10.vb.</summary>
     Public Enum JunctionEnumConstants
-        JctCompressor
-        JctControlValve
-        JctExpansionJoint
+        JctCompressor = 17 ' JctType: the pump junction, the compressor here (SOLVMOD2.12.vb:178)
+        JctControlValve = 9
+        JctExpansionJoint = 30 ' guessed: no junction type here; past MaxJctType, matches none
     End Enum
     ''' <summary>Used in SolveMod.16.vb.</summary>
     Public Enum JunctionModelStatus
@@ -130,10 +134,12 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in SOLVMOD2.3.vb, SolveMod.39.vb.</summary>
     Public Enum JunctionType
-        GeneralClosure
-        VT
-        JP
-        BB
+        ' JctType codes (JunctionTypeEnum) by the data read (SolveMod.39.vb:645-707): JTank,
+        ' JPresKnown, the branch.
+        GeneralClosure = 30 ' guessed: no junction type here; past MaxJctType, matches none
+        VT = 2
+        JP = 4
+        BB = 1
     End Enum
     ''' <summary>Used in ControlValve.3.vb.</summary>
     Public Enum ModelStatusEnum
@@ -174,10 +180,11 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in SOLVMOD2.19.vb.</summary>
     Public Enum ValveTypes
-        VALVE_
-        CHECK_VALVE_
-        RELIEF_VALVE_
-        CONTROL_VALVE_
+        ' JctType codes (JunctionTypeEnum) by the data each branch reads (SOLVMOD2.19.vb:148-255).
+        VALVE_ = 8
+        CHECK_VALVE_ = 10
+        RELIEF_VALVE_ = 21
+        CONTROL_VALVE_ = 9
     End Enum
     ''' <summary>Used in DBCustom_Mod.8.vb.</summary>
     Public Enum whatCopyEnum

@@ -214,16 +214,19 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const ComponentTypeBallValve As Integer = 11
 
     ' First used in JunctionCommon.17.vb.
-    Friend Const jtBranch As Integer = 0
-    Friend Const jtTank As Integer = 1
-    Friend Const jtPresKnown As Integer = 2
-    Friend Const jtWye As Integer = 3
+    ' JctType codes (JunctionTypeEnum), by the data each case reads: JBranch, JTank, JPresKnown,
+    ' JTeeWye.
+    Friend Const jtBranch As Integer = JunctionTypeEnum.BRANCH
+    Friend Const jtTank As Integer = JunctionTypeEnum.TANK
+    Friend Const jtPresKnown As Integer = JunctionTypeEnum.PRESSURE_KNOWN
+    Friend Const jtWye As Integer = JunctionTypeEnum.TEE_AND_WYE
     Friend Const wyCrane As Integer = 4
     Friend Const modError As Integer = 5
 
     ' First used in Junction_Mod.4.vb.
-    Friend Const cWye As Integer = 0
-    Friend Const cBranch As Integer = 1
+    ' JctType codes of the "complex" junctions that hold up to three pipes (JunctionTypeEnum).
+    Friend Const cWye As Integer = JunctionTypeEnum.TEE_AND_WYE
+    Friend Const cBranch As Integer = JunctionTypeEnum.BRANCH
 
     ' First used in HeatExchanger_Form.3.vb.
     Friend Const modFrictionValue As Integer = 0
@@ -327,33 +330,35 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const MODEL_STATUS_SOLVER_CLOSED As Integer = 13
 
     ' First used in GraphData_Form.31.vb.
-    Friend Const JCT_Nonex As Integer = 0
-    Friend Const JCT_Continuity As Integer = 1
-    Friend Const JCT_Gate As Integer = 2
-    Friend Const JCT_Demand As Integer = 3
-    Friend Const JCT_Reservoir As Integer = 4
-    Friend Const JCT_Tank3 As Integer = 5
-    Friend Const JCT_Tank1 As Integer = 6
-    Friend Const JCT_Idealconv As Integer = 7
-    Friend Const JCT_Heatex As Integer = 8
-    Friend Const JCT_Source As Integer = 9
-    Friend Const JCT_JetPump As Integer = 10
-    Friend Const JCT_JoinBranch As Integer = 11
-    Friend Const JCT_ForkBranch As Integer = 12
-    Friend Const JCT_InlinePump As Integer = 13
-    Friend Const JCT_Measurement As Integer = 14
-    Friend Const JCT_RangePoint As Integer = 15
-    Friend Const JCT_RangeLine As Integer = 16
-    Friend Const JCT_RangeBox As Integer = 17
-    Friend Const JCT_Valve1D As Integer = 18
-    Friend Const JCT_ThreePortValve As Integer = 19
-    Friend Const JCT_Valve2D As Integer = 20
-    Friend Const JCT_MOV As Integer = 21
-    Friend Const JCT_FCV As Integer = 22
-    Friend Const JCT_PRV_PM As Integer = 23
-    Friend Const JCT_FourPortValve As Integer = 24
-    Friend Const JCT_ThreeWayValve As Integer = 25
-    Friend Const JCT_CrossSection As Integer = 26
+    ' JctType codes: the three that name a junction type here take its number (JunctionTypeEnum);
+    ' the others name none, so they are numbered past MaxJctType (29) and match no junction.
+    Friend Const JCT_Heatex As Integer = JunctionTypeEnum.HEAT_EXCH
+    Friend Const JCT_JetPump As Integer = JunctionTypeEnum.JET_PUMP
+    Friend Const JCT_ThreeWayValve As Integer = JunctionTypeEnum.THREE_WAY_VALVE
+    Friend Const JCT_Nonex As Integer = 30
+    Friend Const JCT_Continuity As Integer = 31
+    Friend Const JCT_Gate As Integer = 32
+    Friend Const JCT_Demand As Integer = 33
+    Friend Const JCT_Reservoir As Integer = 34
+    Friend Const JCT_Tank3 As Integer = 35
+    Friend Const JCT_Tank1 As Integer = 36
+    Friend Const JCT_Idealconv As Integer = 37
+    Friend Const JCT_Source As Integer = 38
+    Friend Const JCT_JoinBranch As Integer = 39
+    Friend Const JCT_ForkBranch As Integer = 40
+    Friend Const JCT_InlinePump As Integer = 41
+    Friend Const JCT_Measurement As Integer = 42
+    Friend Const JCT_RangePoint As Integer = 43
+    Friend Const JCT_RangeLine As Integer = 44
+    Friend Const JCT_RangeBox As Integer = 45
+    Friend Const JCT_Valve1D As Integer = 46
+    Friend Const JCT_ThreePortValve As Integer = 47
+    Friend Const JCT_Valve2D As Integer = 48
+    Friend Const JCT_MOV As Integer = 49
+    Friend Const JCT_FCV As Integer = 50
+    Friend Const JCT_PRV_PM As Integer = 51
+    Friend Const JCT_FourPortValve As Integer = 52
+    Friend Const JCT_CrossSection As Integer = 53
 
     ' First used in Optimization_Mod.vb.
     Friend Const CNLSPError As Integer = 0

@@ -76,11 +76,13 @@ Friend NotInheritable Class Junction_Cls
         jnctypeControlValve = 9
     End Enum
     Public Enum JunctionTypeEnum
-        Flow = 100
-        Pressure = 101
+        ' JctType codes (GlobalDeclarations.JunctionTypeEnum), by the data SolveMod.23.vb reads:
+        ' JFlowKnown, the assigned pressure that always starts a leg, JTank, JValve, JOrifice.
+        Flow = 3
+        Pressure = 4
         Tank = 2
         Valve = 8
-        Orifice_Plate_or_RestrictionOrifice = 102
+        Orifice_Plate_or_RestrictionOrifice = 12
         ControlValve = 9
         ReliefValve = 21
         CheckValve = 10
@@ -141,7 +143,7 @@ Friend NotInheritable Class CDI
     Private Sub New()
     End Sub
     Public Enum eJctType
-        Relief = 100
+        Relief = 21 ' reads JReliefValve (SolveMod.24.vb:65): JunctionTypeEnum.RELIEF_VALVE
         Tank = 2
         PressureKnown = 4
         Pump = 17

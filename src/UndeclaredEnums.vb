@@ -1380,17 +1380,21 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
 Public Enum CompTypeEnum
-    compJctMerge
-    compMeter
-    compPump
-    comptypeCOMPRESSOR
-    comptypeVALVE_BV
-    comptypeVALVE_GV
-    comptypeVALVE_NV
-    comptypeVALVE_CV
-    comptypeVALVE_PRV
-    comptypeHEATEX
-    comptypeRESERVOIR
+    ' JctType codes and NumberOfComponentTypes indices (JunctionTypeEnum): the pumps (listed as
+    ' "Compressors/Fans"), the heat exchangers, the tanks; the five valve kinds GraphData_Form.19.vb
+    ' sums and lists together are the five valve junction types (which name is which is not shown).
+    compPump = 17
+    comptypeCOMPRESSOR = 17
+    comptypeVALVE_BV = 8
+    comptypeVALVE_GV = 10
+    comptypeVALVE_NV = 27
+    comptypeVALVE_CV = 9
+    comptypeVALVE_PRV = 21
+    comptypeHEATEX = 15
+    comptypeRESERVOIR = 2
+    ' Guessed: no junction type here; past MaxJctType (29), so they match none.
+    compJctMerge = 30
+    compMeter = 31
     CompTypeValve = 8 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (JValve / JHeatExch follow)
     CompTypeHeatExchanger = 15
 End Enum

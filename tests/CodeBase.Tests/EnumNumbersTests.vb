@@ -13,6 +13,23 @@ Public Class EnumNumbersTests
         FORMMDI.MNU_FileNew()
     End Sub
 
+    ''' <summary>
+    ''' A new model drawn through the program's API: assigned pressure 1, a junction of the given
+    ''' type 2 and assigned pressure 3, joined by pipes 1 (1 to 2) and 2 (2 to 3), connected as the
+    ''' Run command connects them. Returns the middle junction's index.
+    ''' </summary>
+    Private Shared Function BuildTwoPipeModel(ByVal MiddleType As JunctionTypeEnum) As Integer
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(MiddleType, 2, 300, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 500, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddPipe(1, 1, 2), [Is].Empty)
+        Assert.That(Api.AFTAPIAddPipe(2, 2, 3), [Is].Empty)
+        AutoConnectAll(False)
+        Return JctTagRegister.GetObjIndexFromTag(2)
+    End Function
+
     ''' <summary>One project fluid of the given library, as the fluid panel's transfer makes it.</summary>
     Private Shared Sub SetProjectFluid(ByVal Library As FluidDatabase, ByVal Name As String)
         With ComponentData.SystemData
@@ -67,6 +84,19 @@ Public Class EnumNumbersTests
         Assert.That(Log.Messages, [Is].Empty)
         Assert.That(ComponentData.SystemData.VariableProperties, [Is].EqualTo(CInt(fluidVariablePropertiesEnum.fluidVariablePropertiesConstant)))
         Assert.That(ComponentData.ParameterData.PreferredUnits(44), [Is].Not.Empty)
+    End Sub
+
+    ' A branch the workspace made (JunctionTypeEnum.BRANCH) has its losses read from the branch's
+    ' own data (AllZeroLossCoefficients, which the pipe join checks): a loss coefficient entered for
+    ' one of its pipes makes it lossy, and none makes it lossless.
+    <Test>
+    Public Sub BranchLossesAreReadFromTheBranch()
+        StartBehindLicenceCheck()
+        Dim Branch = JctObj(BuildTwoPipeModel(JunctionTypeEnum.BRANCH))
+        Assert.That(Branch.AllZeroLossCoefficients(True), [Is].True)
+        Branch.JBranch.K_In(1) = 0.5
+        Branch.JBranch.K_Out(1) = 0.5
+        Assert.That(Branch.AllZeroLossCoefficients(True), [Is].False)
     End Sub
 
 End Class
