@@ -441,18 +441,23 @@ End Enum
 
 ''' <summary>Used in Directed_Graph.vb, SOLVMOD2.10.vb, SOLVMOD2.28.vb and 2 more.</summary>
 Public Enum PipeEndEnum
-    PipeEndK = 2 ' = CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2)
+    ' A pipe's two ends, as CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2): JctIndexAtPipeEnd
+    ' reads 1 as the upstream and 2 as the downstream end (Pipe_Cls.2.vb:223), the end outputs are
+    ' indexed 1 (inlet) and 2 (outlet), and a junction's PipeIndex(1) and (2) are its inlet and
+    ' outlet pipes (SOLVMOD2.10.vb:207-215).
+    PipeEndK = 2
     PipeEndJ = 1
-    UpstreamEnd
-    DownstreamEnd
-    pipeEndTmin
-    pipeEndTout
-    pipeEndPmin
-    pipeEndPout
-    FromNode
-    ToNode
-    PipeInput
-    PipeOutput
+    UpstreamEnd = 1
+    DownstreamEnd = 2
+    FromNode = 1
+    ToNode = 2
+    PipeInput = 1
+    PipeOutput = 2
+    ' Guessed: MaxMinPipePress ranges (SOLVMOD2.28.vb:229-233); which range each means is not shown.
+    pipeEndTmin = 4
+    pipeEndTout = 5
+    pipeEndPmin = 6
+    pipeEndPout = 7
 End Enum
 
 ''' <summary>Used in HeatExchanger.11.vb, Pump.21.vb.</summary>

@@ -99,4 +99,18 @@ Public Class EnumNumbersTests
         Assert.That(Branch.AllZeroLossCoefficients(True), [Is].False)
     End Sub
 
+    ' A pipe's ends: JctIndexAtPipeEnd gives the upstream junction for the upstream end and the
+    ' downstream one for the downstream end, so the force path within one pipe runs from its inlet
+    ' junction to its outlet junction (DirectedDiagram).
+    <Test>
+    Public Sub PipeEndsNameTheirOwnJunctions()
+        StartBehindLicenceCheck()
+        BuildTwoPipeModel(JunctionTypeEnum.BRANCH)
+        Dim Pipe = PipeObj(PipeIndexFromTag(1))
+        Assert.That(Pipe.JctIndexAtPipeEnd(PipeEndEnum.UpstreamEnd), [Is].EqualTo(JctTagRegister.GetObjIndexFromTag(1)))
+        Assert.That(Pipe.JctIndexAtPipeEnd(PipeEndEnum.DownstreamEnd), [Is].EqualTo(JctTagRegister.GetObjIndexFromTag(2)))
+        Dim Path = WorkspaceComparer.GetShortestPathFromSourcePipeToDestinationPipe_Forces(1, 0, 1, 10)
+        Assert.That(Path.Item1, [Is].EqualTo({1, 2}))
+    End Sub
+
 End Class
