@@ -395,8 +395,8 @@ Partial Module Dialog_Mod
             ''  Get the file path
             StrLen = FORMMDI.CMDialogSave.FileName.Length
             ProjectPathName = FORMMDI.CMDialogSave.FileName
-            '  Store the file name in ProjectName
-            ProjectName = RightX(FORMMDI.CMDialogSave.FileName, InStrRev(FORMMDI.CMDialogSave.FileName, "\"))
+            '  Store the file name in ProjectName (after the last "\" or separator of this system)
+            ProjectName = RightX(FORMMDI.CMDialogSave.FileName, Math.Max(InStrRev(FORMMDI.CMDialogSave.FileName, "\"), InStrRev(FORMMDI.CMDialogSave.FileName, IO.Path.DirectorySeparatorChar)))
 
             ' NumBackups is negated only for this save and lock, then restored to its original
             ' sign. Anything added between these lines must not leave early, or the setting stays

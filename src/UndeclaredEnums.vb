@@ -6151,8 +6151,11 @@ Public Enum demotypeEnum
     Demo1 = 1 ' DemoType 0 = not a demo (AutoSave.vb, FileIO_Mod.17.vb)
     noDemo = 0
     demoNone = 0
-    arrowDemoType
-    arrowAcedDemoType
+    ' Save As refreshes the caption and recent files for these two (Dialog_Mod.6.vb); CheckDemoFileSave
+    ' refuses DemoType 1, 3 and 4 before that, so the two that reach it are 0 (the full program,
+    ' Version.vb) and 2 (Demo Option 2, which saves: SolveMod.5.vb, SOLVMOD2.3.vb).
+    arrowDemoType = 0
+    arrowAcedDemoType = 2
     DemoType_None = 0
 End Enum
 

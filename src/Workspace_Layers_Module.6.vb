@@ -34,7 +34,7 @@ Partial Module Workspace_Layers_Module
         ErrLocation = ""
 
         If Not ReadFromLTF Then
-            InitializeLayers(True)
+            InitializeLayers(False, False)
         End If
 
         Dim ImportFromExistingModel As Boolean = ReadFromExistingModel

@@ -504,14 +504,17 @@ Partial Module Workspace_Mod
         ElseIf ProjectName.Substring(0, 2) = "\\" Then
             'UNC path
             ProjectPathName = ProjectName
+        ElseIf IO.Path.IsPathRooted(ProjectName) Then
+            ' A rooted path of this system is used as is too.
+            ProjectPathName = ProjectName
         Else
             ProjectPathName = BuildFilePath(ProjectName, 2, 0)
         End If
 
-        ' This scans back to the last backslash, so ProjectPathName must contain one. For example,
-        ' "C:\Models\Loop1" gives ProjectName "Loop1".
+        ' This scans back to the last backslash or separator of this system, so ProjectPathName
+        ' must contain one. For example, "C:\Models\Loop1" gives ProjectName "Loop1".
         i = ProjectPathName.Length - 1
-        Do Until ProjectPathName.Substring(i, 1) = "\"
+        Do Until ProjectPathName.Substring(i, 1) = "\" OrElse ProjectPathName(i) = IO.Path.DirectorySeparatorChar
             i = i - 1
         Loop
         ProjectName = ProjectPathName.Substring(i + 1)

@@ -1,0 +1,131 @@
+Imports System.IO
+Imports System.Windows.Forms
+
+''' <summary>
+''' The model file through the File menu items (Save As, New, Open, the recent files), run from
+''' behind the licence check as a user runs them.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class ModelFileTests
+
+    Private mFolder As String
+    Private mStartFolder As String
+
+    <SetUp>
+    Public Sub MakeFolder()
+        StartBehindLicenceCheck()
+        mStartFolder = Environment.CurrentDirectory
+        mFolder = Path.Combine(Path.GetTempPath(), "modelfile-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+    End Sub
+
+    <TearDown>
+    Public Sub NewModelAndRemoveFolder()
+        ' Later tests start from a new, saved model (File > New, which also drops this file's lock).
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Environment.CurrentDirectory = mStartFolder
+        Try
+            Directory.Delete(mFolder, True)
+        Catch
+        End Try
+    End Sub
+
+    ' A model of three junctions and two pipes, each with its own name, built on the workspace.
+    Private Shared Sub BuildThreeJunctionModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.TANK, 11, 100, 100), [Is].EqualTo(""))
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 12, 300, 150), [Is].EqualTo(""))
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 13, 500, 100), [Is].EqualTo(""))
+        Assert.That(Api.AFTAPIAddPipe(21, 11, 12), [Is].EqualTo(""))
+        Assert.That(Api.AFTAPIAddPipe(22, 12, 13), [Is].EqualTo(""))
+        JctObj(JctIndexFromTag(11)).Name = "Supply Tank"
+        JctObj(JctIndexFromTag(12)).Name = "Tee North"
+        JctObj(JctIndexFromTag(13)).Name = "Outfall"
+        PipeObj(PipeIndexFromTag(21)).Name = "Feed Line"
+        PipeObj(PipeIndexFromTag(22)).Name = "Drain Line"
+        AutoConnectAll(False)
+        ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedDoNotEraseOutput
+    End Sub
+
+    ' What a user sees of the model: each junction's number, name, type and place, and each
+    ' pipe's number, name and the junctions at its ends.
+    Private Shared Function ModelSummary() As String
+        Dim Lines As New List(Of String)
+        For i As Integer = 1 To MaxJctIndex
+            With JctObj(i)
+                Lines.Add(String.Format("J{0} {1} type {2} at {3},{4}", .Number, .Name, .JctType, .GoJunction.Center.X, .GoJunction.Center.Y))
+            End With
+        Next
+        For i As Integer = 1 To MaxPipeIndex
+            With PipeObj(i)
+                Lines.Add(String.Format("P{0} {1} from J{2} to J{3}", .Number, .Name,
+                                        JctObj(.UpstreamJctIndex).Number, JctObj(.DownstreamJctIndex).Number))
+            End With
+        Next
+        Return String.Join(vbLf, Lines)
+    End Function
+
+    ' Saves the model through File > Save As, answering the save window with FilePath.
+    Private Shared Function SaveAs(ByVal FilePath As String) As DialogLog
+        Return RunWithDialogs(Sub() FORMMDI.tb_File_saveas.PerformClick(),
+                              Function(F As Form)
+                                  If F.GetType().Name <> "DialogForm" Then Return False
+                                  AnswerFileDialog(F, FilePath)
+                                  Return True
+                              End Function)
+    End Function
+
+    ' Issue 21: Save As → New → Open through the menu items brings the same model back, and the
+    ' caption and the recent-file list show the saved file.
+    <Test>
+    Public Sub SaveAsNewOpenRoundTrip()
+        BuildThreeJunctionModel()
+        Dim Before As String = ModelSummary()
+        Dim FilePath As String = Path.Combine(mFolder, "three junctions.aro")
+
+        Dim Log As DialogLog = SaveAs(FilePath)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(File.Exists(FilePath), [Is].True)
+        Assert.That(FORMMDI.Text, Does.EndWith(" - three junctions.aro"))
+        Assert.That(FORMMDI.tb_File_Previous1.Visible, [Is].True)
+        Assert.That(FORMMDI.tb_File_Previous1.Text, Does.Contain("three junctions.aro"))
+
+        Log = RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(MaxJctIndex + MaxPipeIndex, [Is].EqualTo(0))
+        Assert.That(ScenarioMgr, [Is].Not.Null)
+
+        Log = RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
+                             Function(F As Form)
+                                 If F.GetType().Name <> "DialogForm" Then Return False
+                                 AnswerFileDialog(F, FilePath)
+                                 Return True
+                             End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(ModelSummary(), [Is].EqualTo(Before))
+        Assert.That(FORMMDI.Text, Does.EndWith(" - three junctions.aro"))
+        Assert.That(WorkspaceLayersDS.Tables("Layer").Rows.Count, [Is].EqualTo(1))
+    End Sub
+
+    ' Issue 21: after File > New, recent file 1 (a rooted path of this system) opens the model.
+    <Test>
+    Public Sub RecentFileReopens()
+        BuildThreeJunctionModel()
+        Dim Before As String = ModelSummary()
+        Dim FilePath As String = Path.Combine(mFolder, "recent model.aro")
+        Assert.That(SaveAs(FilePath).Failure, [Is].Null)
+        RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Environment.CurrentDirectory = mStartFolder
+
+        Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_File_Previous1.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(ProjectPathName, [Is].EqualTo(FilePath))
+        Assert.That(ModelSummary(), [Is].EqualTo(Before))
+    End Sub
+
+End Class
