@@ -120,6 +120,30 @@ Public Class DesignNotebook
 
 	End Sub
 
+	''' <summary>
+	''' Reads the notebook line that WriteToFileJSON wrote, from the [DESIGN NOTEBOOK DATA] section
+	''' loaded from an opened model file, and adds its entries to this notebook. ErrLocation is
+	''' cleared first, as the parametric manager's reader does.
+	''' </summary>
+	Public Sub ReadFromFileJSON(ByRef ErrLocation As String)
+		Dim lineNumber As Integer = 0, valueData As String = ""
+		ErrLocation = ""
+		GetInputLine("Notebook", lineNumber, valueData, ErrLocation)
+		If lineNumber = 0 Then Return
+		Dim Saved As DesignNotebook = ParametricDataDotNetStandard.Generic.FileIO.ReadObjectFromJsonString(Of DesignNotebook)(valueData)
+		mvarNotebookVersion = Saved.NotebookVersion
+		NotebookAttachments.AddRange(Saved.NotebookAttachments)
+		For Each Entry In Saved.NotebookChangelog
+			NotebookChangelog(Entry.Key) = Entry.Value
+		Next
+		For Each Entry In Saved.NotebookApprovals
+			NotebookApprovals(Entry.Key) = Entry.Value
+		Next
+		For Each Entry In Saved.NotebookLibraries
+			NotebookLibraries(Entry.Key) = Entry.Value
+		Next
+	End Sub
+
 	Public Sub WriteLibrariesToModelFile(ByVal StreamWriter As StreamWriter)
 		'get all the libraries that are used in the model and save to file
 		'Write libraries for each data type to model file

@@ -850,6 +850,17 @@ Skip_Workspace_Prefs:
         FORMMDI.displayStatus(errmsg)
         RawDataManager.ReadRawDataReferences(FileNum)
 
+        'Load the Design Notebook (a file without one opens with an empty notebook)
+        errmsg = "Reading Design Notebook"
+        FORMMDI.displayStatus(errmsg)
+        DesignNotebookObj = New DesignNotebook
+        temp = "[DESIGN NOTEBOOK DATA]"
+        NEWLoadHeadingData(FileNum, temp, chapter_number)
+        If chapter_number > 0 Then
+            DesignNotebookObj.ReadFromFileJSON(errmsg)
+            If Not String.IsNullOrEmpty(errmsg) Then DispErrMsg(errmsg, appNumbers.appNumberCurrent, 0, BuildNumber)
+        End If
+
         FORMMDI.displayStatus("Loading Scenario")
 
         ' The saved scenario is used unless the preference is No. Complexity level 100 and above

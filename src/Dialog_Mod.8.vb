@@ -500,6 +500,10 @@ Partial Module Dialog_Mod
 					ComponentData.RawDataManager.WriteAllRawDataReferences(TempFile, True)
 				End If
 
+				''***Save the Design Notebook (its place in the save order: SaveStateEnum.DesignNotebook)
+				If FileIO_Mod.SaveStatus >= 2 Then FileIO_Mod.SaveStatus = FileIO_Mod.SaveStateEnum.DesignNotebook
+				DesignNotebookObj.WriteToFileJSON(TempFile)
+
 				''**** 
 				''*** Save the References to Components and Scenarios
 				''****

@@ -128,4 +128,28 @@ Public Class ModelFileTests
         Assert.That(ModelSummary(), [Is].EqualTo(Before))
     End Sub
 
+    ' Issue 32: a note written in the design notebook is in the model file that File > Save As
+    ' writes, and File > Open brings it back (over what the notebook held since).
+    <Test>
+    Public Sub DesignNotebookNoteRoundTrip()
+        BuildThreeJunctionModel()
+        DesignNotebookObj.NotebookChangelog(1) = Tuple.Create("2026-12-16", "Tee North moved east")
+        DesignNotebookObj.NotebookApprovals(1) = Tuple.Create("2026-12-17", "JS", "Tee North")
+        Dim FilePath As String = Path.Combine(mFolder, "notebook.aro")
+        Assert.That(SaveAs(FilePath).Failure, [Is].Null)
+        Assert.That(File.ReadAllText(FilePath), Does.Contain("[DESIGN NOTEBOOK DATA]").And.Contain("Tee North moved east"))
+
+        DesignNotebookObj.NotebookChangelog.Clear()
+        Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
+                                              Function(F As Form)
+                                                  If F.GetType().Name <> "DialogForm" Then Return False
+                                                  AnswerFileDialog(F, FilePath)
+                                                  Return True
+                                              End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(DesignNotebookObj.NotebookChangelog(1), [Is].EqualTo(Tuple.Create("2026-12-16", "Tee North moved east")))
+        Assert.That(DesignNotebookObj.NotebookApprovals(1), [Is].EqualTo(Tuple.Create("2026-12-17", "JS", "Tee North")))
+    End Sub
+
 End Class
