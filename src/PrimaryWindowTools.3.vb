@@ -104,14 +104,33 @@ Partial Module PrimaryWindowTools
     ''' for a existing row in the toolbar table that has the VISIBLE index ON
     ''' </summary>
     Private Function CheckToolVisible(ByRef PrimaryWindowIndex As Integer, ByRef ToolIndex As DevExpress.XtraBars.BarItemLink) As Integer
-        ' These two items return 1 for every primary window. Any other item must be an AFTBarItem,
-        ' or the cast below throws.
+        ' These two items return 1 for every primary window. Any other item must be an AFTBarItem.
         If ToolIndex.Item Is FORMMDI.TGL_SimpleLayersView Or ToolIndex.Item Is FORMMDI.txt_LayersON Then ' don't remember this item
             ' always invisible
             Return 1 ' turn off
         Else
             Return CheckToolVisible(PrimaryWindowIndex, CType(ToolIndex.Item, AFTBarItem))
         End If
+    End Function
+
+    ''' <summary>
+    ''' The toolbar table is not in the source; the main window's per-window toolbars stand for it,
+    ''' numbered as PrimaryWindowEnum (tsb_Workspace 1 ... tsb_Optimization 6). The item shows in
+    ''' the window when one of its links is on that window's toolbar, or when it is on no window's
+    ''' toolbar. Returns 1 to show, 0 to hide.
+    ''' </summary>
+    Private Function CheckToolVisible(ByRef PrimaryWindowIndex As Integer, ByRef ToolIndex As AFTBarItem) As Integer
+        Dim WindowBars() As DevExpress.XtraBars.Bar = {FORMMenus.tsb_Workspace, FORMMenus.tsb_Input, FORMMenus.tsb_Output, FORMMenus.tsb_Graph_Results, FORMMenus.tsb_Visual_Report, FORMMenus.tsb_Optimization}
+        Dim OnAWindowBar As Boolean = False
+        For BarIndex As Integer = 1 To WindowBars.Length
+            For Each DLink As DevExpress.XtraBars.BarItemLink In WindowBars(BarIndex - 1).ItemLinks
+                If DLink.Item Is ToolIndex Then
+                    If BarIndex = PrimaryWindowIndex Then Return 1
+                    OnAWindowBar = True
+                End If
+            Next
+        Next
+        Return If(OnAWindowBar, 0, 1)
     End Function
 
 End Module

@@ -128,8 +128,16 @@ Partial Module PrimaryWindowTools
         'This function takes the ToolIndex ID of a particular form and determines if the barItem is Enabled.
         If ToolIndex.Item Is FORMMDI.TGL_SimpleLayersView Then Return 1
         If ToolIndex.Item Is FORMMDI.txt_LayersON Then Return 1
-        ' Any other item must be an RENVEVIABarItem, or CType throws.
+        ' Any other item must be an AFTBarItem.
         Return CheckToolEnable(PrimaryWindowIndex, CType(ToolIndex.Item, AFTBarItem))
+    End Function
+
+    ''' <summary>
+    ''' An item is enabled in the windows it shows in (CheckToolVisible, from the per-window
+    ''' toolbars that stand for the missing toolbar table). Returns -1 to enable, 0 to disable.
+    ''' </summary>
+    Private Function CheckToolEnable(ByRef PrimaryWindowIndex As Integer, ByRef ToolIndex As AFTBarItem) As Integer
+        Return If(CheckToolVisible(PrimaryWindowIndex, ToolIndex) <> 0, -1, 0)
     End Function
 
 End Module
