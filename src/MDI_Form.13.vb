@@ -430,7 +430,7 @@ Partial Friend Class MDI_Form
 		'Clear data structures
 		ClearModelObjects()
 
-		ClearOutputWindows(False)
+		ClearOutputWindows(False, False, False, False, False)
 
 		'delete .ptp file of the current project path. (if project is locked)
 		Try
@@ -504,7 +504,7 @@ Partial Friend Class MDI_Form
 
 		' Workspace initialization
 		ClearModelObjects()
-		ClearOutputWindows(False)
+		ClearOutputWindows(False, False, False, False, False)
 
 		Try
 			Dim deleteFile = ProjectPathNameLocked(ProjectPathName) 'path name of file to be deleted
