@@ -1,4 +1,4 @@
-Imports DevExpress.XtraGrid
+﻿Imports DevExpress.XtraGrid
 Imports DevExpress.XtraVerticalGrid
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraTreeList
@@ -415,7 +415,7 @@ Partial Public Class LibraryBrowser_UC
     ''' <summary>
     ''' Headers are upper-cased, e.g. "[Fluid List]" becomes "[FLUID LIST]", the same form
     ''' GetLibHeaderFromFieldEnum returns. Junction headers come only from junction types valid for
-    ''' the app, so the list can be empty. None yields one empty string, and Cost has no case.
+    ''' the app, so the list can be empty. None yields one empty string, and Cost an empty list.
     ''' </summary>
     Private Function GetContentTypeLibraryHeader(Type As ContentType) As List(Of String)
         Select Case Type
@@ -457,6 +457,9 @@ Partial Public Class LibraryBrowser_UC
                         })
             Case ContentType.None
                 Return New List(Of String)({""})
+            Case ContentType.Cost
+                ' Cost content is read from the cost library files, not from a section here.
+                Return New List(Of String)
         End Select
     End Function
 
