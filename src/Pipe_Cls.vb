@@ -34,7 +34,7 @@ Partial Friend Class Pipe_Cls
     ' Make an index to the special (mProp) index
     Friend PipeIndex As Integer
 
-    Private mvarName As String
+    Private mvarName As String = ""
     Private mvarLengthUnits As String
     Private mvarElevationUnits As String
     Private mvarBeginElevation As Single

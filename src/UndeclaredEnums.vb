@@ -3513,8 +3513,10 @@ End Enum
 
 ''' <summary>Used in Units_Mod.7.vb.</summary>
 Public Enum UnitCurrentStatusEnum
-    UnitCurrentlyAvailable
-    UnitNotLoaded
+    ' The unit data's own statuses (Units_Mod.14.vb unitstatusEnum): the unit tables add every
+    ' listed unit as unitstatusActive, and a unit not used in the model is an inactive one.
+    UnitCurrentlyAvailable = unitstatusEnum.unitstatusActive
+    UnitNotLoaded = unitstatusEnum.unitstatusInactive
 End Enum
 
 ''' <summary>Used in SolveMod.27.vb.</summary>
