@@ -63,4 +63,36 @@ Public Class PipeEditTests
         Assert.That(Copy.BuildData().Split(","c).Length, [Is].EqualTo(Record.Split(","c).Length))
     End Sub
 
+    ' Issue 25 (2): Edit > Global Pipe Edit applies a length set in the template pipe's window to
+    ' the pipes chosen, and leaves the others.
+    <Test>
+    Public Sub GlobalPipeEditAppliesLengthToChosenPipes()
+        BuildOnePipeModel()
+        Assert.That(New AFTAPI.AFTAPIService().AFTAPIAddPipeByCoords(2, 100, 400, 500, 400), [Is].Empty)
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Edit_GlobalPipeEdit.PerformClick(),
+            Function(F)
+                If SetLengthAndOK(F, "75", "feet") Then Return True
+                Dim G = TryCast(F, GlobalEdit_Pipe_Form)
+                If G Is Nothing Then Return False
+                For i = 0 To G.LST_Pipes.RENVEVIAList.Count - 1
+                    G.LST_Pipes.SetItemChecked(i, G.LST_Pipes.RENVEVIAList(i).Value = 2)
+                Next
+                G.OPT_PipeTypes_New.Checked = True
+                AnswerNested(Sub() G.BTN_OpenSpecWindow.PerformClick())
+                With G.GRD_SpecificPipeChanges
+                    For r = 0 To .Rows - 1
+                        If .RowData(r) = 7 Then .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                    Next
+                End With
+                G.BTN_ApplyChanges.PerformClick()
+                G.BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(PipeObj(PipeIndexFromTag(2)).LengthTotal, [Is].EqualTo(75).Within(0.001))
+        Assert.That(PipeObj(PipeIndexFromTag(2)).LengthUnits, [Is].EqualTo("feet"))
+        Assert.That(PipeObj(PipeIndexFromTag(1)).NumLengthSegments, [Is].EqualTo(0))
+    End Sub
+
 End Class
