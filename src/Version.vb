@@ -465,6 +465,12 @@ Module Version
 
     Friend Sub DBManager()
 
+        Dim Form1 As DBManager_Form
+
+        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+
+        Form1 = New DBManager_Form
+        Form1.ShowDialog(FORMMDI)
 
     End Sub
 
