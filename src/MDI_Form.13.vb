@@ -623,6 +623,10 @@ Partial Friend Class MDI_Form
 
 	Friend Sub MNU_FilePrintSetup()
 		Dim PrintSetupForm As New Print_Form
+		' Print_Form edits the page setup of the diagram and print document handed in, as
+		' AFTDiagram.PrintShowDialog hands them in: here the workspace's.
+		PrintSetupForm.Diagram = FORMWorkspace.DiagramWS
+		Printer_Mod.PrinterDoc = New Drawing.Printing.PrintDocument
 		PrintSetupForm.ShowDialog()
 	End Sub
 

@@ -112,6 +112,35 @@ Namespace C1.Win.C1Preview
 
         Public Property IntegrateExternalTools As Boolean
 
+        Private _painting As Boolean
+        Private _paintSkipped As Boolean
+
+        ''' <summary>
+        ''' The base pane prints the document into its pages when it first paints. A window the
+        ''' document refreshes while it prints (a progress window) paints the pane again meanwhile:
+        ''' that paint waits for the pages instead of printing the document a second time inside the first.
+        ''' </summary>
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            If _painting Then
+                _paintSkipped = True
+                Return
+            End If
+            _painting = True
+            Try
+                MyBase.OnPaint(e)
+            Finally
+                _painting = False
+            End Try
+            If _paintSkipped Then
+                _paintSkipped = False
+                Invalidate()
+            End If
+            RaiseEvent Painted(Me, EventArgs.Empty)
+        End Sub
+
+        ''' <summary>After each paint, once any printing of the pages it did is over.</summary>
+        Friend Event Painted As EventHandler
+
         ''' <summary>The zoom, 1 being actual size.</summary>
         Public Property ZoomFactor As Double
             Get
@@ -328,6 +357,7 @@ Namespace C1.Win.C1Preview
             Next
             WireToolBars()
             AddHandler _thumbs.SelectedIndexChanged, Sub(s, e) If _thumbs.SelectedIndex >= 0 Then GoToPage(_thumbs.SelectedIndex)
+            AddHandler _pane.Painted, AddressOf ListPages
             AddHandler _pane.StartPageChanged, Sub(s, e) _toolBars.Navigation.PageNo.Text = CStr(_pane.StartPage + 1)
         End Sub
 
@@ -379,11 +409,48 @@ Namespace C1.Win.C1Preview
                 Return _pane.Document
             End Get
             Set(value As Object)
+                If _pane.Document IsNot Nothing Then
+                    RemoveHandler _pane.Document.BeginPrint, AddressOf PreviewBegun
+                    RemoveHandler _pane.Document.PrintPage, AddressOf PagePrinted
+                    RemoveHandler _pane.Document.EndPrint, AddressOf PreviewEnded
+                End If
                 _pane.Document = TryCast(value, PrintDocument)
                 _thumbs.Items.Clear()
+                If _pane.Document IsNot Nothing Then
+                    AddHandler _pane.Document.BeginPrint, AddressOf PreviewBegun
+                    AddHandler _pane.Document.PrintPage, AddressOf PagePrinted
+                    AddHandler _pane.Document.EndPrint, AddressOf PreviewEnded
+                End If
                 _pane.RaisePreviewAction(C1PreviewActionFlags.Reflow)
             End Set
         End Property
+
+        Private _pageCount As Integer
+
+        Private Sub PreviewBegun(sender As Object, e As PrintEventArgs)
+            _pageCount = 0
+        End Sub
+
+        Private Sub PagePrinted(sender As Object, e As PrintPageEventArgs)
+            _pageCount += 1
+        End Sub
+
+        Private _pagesPrinted As Boolean
+
+        Private Sub PreviewEnded(sender As Object, e As PrintEventArgs)
+            If DirectCast(sender, PrintDocument).PrintController.IsPreview Then _pagesPrinted = True
+        End Sub
+
+        ''' <summary>Once the pane has printed the document into its pages, lists them in the side panel.</summary>
+        Private Sub ListPages(sender As Object, e As EventArgs)
+            If Not _pagesPrinted Then Return
+            _pagesPrinted = False
+            _thumbs.Items.Clear()
+            For i = 1 To _pageCount
+                _thumbs.Items.Add("Page " & i)
+            Next
+            _toolBars.Navigation.LblOfPages.Text = "of " & _pageCount
+        End Sub
 
         Public Property AvailablePreviewActions As C1PreviewActionFlags
             Get
@@ -471,7 +538,8 @@ Namespace C1.Win.C1Preview
                     If doc Is Nothing Then Return
                     Using dlg As New SaveFileDialog With {.Filter = "PDF (*.pdf)|*.pdf", .DefaultExt = "pdf"}
                         If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
-                            Dim pdf As New Global.C1.C1Preview.Export.PdfExporter With {.Document = doc}
+                            ' The file name is chosen above, and no PDF viewer is opened after.
+                            Dim pdf As New Global.C1.C1Preview.Export.PdfExporter With {.Document = doc, .ShowOptions = False, .Preview = False}
                             pdf.Export(dlg.FileName)
                         End If
                     End Using
