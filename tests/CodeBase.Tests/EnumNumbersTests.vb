@@ -92,7 +92,8 @@ Public Class EnumNumbersTests
     <Test>
     Public Sub BranchLossesAreReadFromTheBranch()
         StartBehindLicenceCheck()
-        Dim Branch = JctObj(BuildTwoPipeModel(JunctionTypeEnum.BRANCH))
+        Dim BranchIndex As Integer = BuildTwoPipeModel(JunctionTypeEnum.BRANCH)
+        Dim Branch = JctObj(BranchIndex)
         Assert.That(Branch.AllZeroLossCoefficients(True), [Is].True)
         Branch.JBranch.K_In(1) = 0.5
         Branch.JBranch.K_Out(1) = 0.5
