@@ -219,7 +219,7 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidInterpolationTypeEnum
-        FilteredExhaustive
+        FilteredExhaustive = 2 ' the accuracy code shown as Standard: FluidAccuracyEnum.LowAccuracy (FluidPropertiesData.vb:695)
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidLibrarySourceEnum

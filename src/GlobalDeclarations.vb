@@ -4150,10 +4150,12 @@ Friend Module GlobalDeclarations
         VariableProps = 1
         HeatXferSinglePhase = 2
         HeatXferMultiPhase = 3
+        ' The enthalpy and density table columns (ColPropertyObjIndex = ePropID.EnthalpyTable,
+        ' DensityTable, CurveFit_Form.28.vb:241-262), read through CurveFitConstant.
+        Pressure_EnthalpyProperty = fluidPropertyEnthalpy
+        Pressure_DensityProperty = fluidPropertyDensityTable
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
-        Pressure_EnthalpyProperty = 16
-        Pressure_DensityProperty = 17
         fluidPropertyRank = 18
         fluidPropertyMagneticPolarization = 19
         fluidPropertyElectricPolarization = 20

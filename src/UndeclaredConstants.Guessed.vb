@@ -139,8 +139,10 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const valveOpening As Integer = 15
 
     ' First used in CurveFit_Form.23.vb.
-    Friend Const Pressure_EnthalpyProperty As Integer = 0
-    Friend Const Pressure_DensityProperty As Integer = 1
+    ' The fluid property of the table columns, as fluidPropertyTypeEnum (CurveFit_Form.23.vb:214).
+    Friend Const Pressure_EnthalpyProperty As Integer = fluidPropertyTypeEnum.Pressure_EnthalpyProperty
+    Friend Const Pressure_DensityProperty As Integer = fluidPropertyTypeEnum.Pressure_DensityProperty
+    ' Guessed from here on: only tab labels; which property each names is not shown.
     Friend Const Temperature_EnthalpyProperty As Integer = 2
     Friend Const Temperature_DensityProperty As Integer = 3
     Friend Const Temperature_Quality_EnthalpyProperty As Integer = 4
@@ -154,7 +156,7 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in DatabaseObject.vb.
     Friend Const UseModifyOnFirstCopy As Integer = 0
-    Friend Const NumJctTypes As Integer = 1
+    Friend Const NumJctTypes As Integer = JunctionTypeEnum.MaxJctType ' the loops run over junction types 1 to it
     Friend Const JctTypeListStartVal As Integer = 2
 
     ' First used in DeadEnd.vb.
@@ -370,7 +372,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const NumberOfUnitFamilies As Integer = 45 ' unit families 0 (Length) to 44 (Sound Power Level)
 
     ' First used in UndefinedObjects_UC.vb.
-    Friend Const MaxPropsPerItem As Integer = 0
+    Friend Const MaxPropsPerItem As Integer = 100 ' the largest property-check list an item keeps (Pump.9.vb:124)
 
     ' First used in Valve_Form.11.vb.
     Friend Const VLT_HB_REDUCEDPORT As Integer = 0

@@ -127,9 +127,9 @@ Friend Enum HeatTypeConstants
     Enthalpy = 1
 End Enum
 
-''' <summary>Kind of object a workspace layer row holds. Numbers: guess.</summary>
+''' <summary>Kind of object a workspace layer row holds: objtypesEnum's 2 pipe, 1 junction (ScenarioManager.5.vb:138-186).</summary>
 Friend Enum LayerObjectTypeOptions
-    Pipe = 0
+    Pipe = 2
     Junction = 1
 End Enum
 

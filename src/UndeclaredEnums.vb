@@ -413,24 +413,30 @@ End Enum
 
 ''' <summary>Used in CurveFit_Form.28.vb.</summary>
 Public Enum ePropID
-    Temperature
-    SolidRatio
-    Density
-    Viscosity
-    SpecificHeat
-    ThermalConductivity
-    VaporPressure
-    BulkModulus
-    EnthalpyTable
-    DensityTable
-    Temperature_SolidRatio
-    RigidityModulus
-    YieldStress
-    PowerLawFluid
-    PowerLawK
-    PowerLawN
-    HerschelBulkley_Temperature
-    PowerLaw_Temperature
+    ' Fluid.IndependentVariableType codes (variablepropertyCode), by the columns each case lists
+    ' against Fluid.InterpolatedColumn: 0 temperature and 1 solids (Newtonian), 2 solids with
+    ' rigidity and yield stress, 3 power-law K and n, 5 K, n and yield stress, 4 the remaining
+    ' temperature-based rigidity and yield stress.
+    Temperature = 0
+    SolidRatio = 1
+    Temperature_SolidRatio = 2
+    PowerLawFluid = 3
+    HerschelBulkley_Temperature = 4
+    PowerLaw_Temperature = 5
+    ' Fluid property indices (fluidPropertyTypeEnum), which the columns pass to the fluid's
+    ' curve fits (CurveFitConstant, PropertyUnits).
+    Density = 0
+    Viscosity = 1
+    SpecificHeat = 2
+    ThermalConductivity = 3
+    VaporPressure = 4
+    BulkModulus = 5
+    RigidityModulus = 6
+    YieldStress = 7
+    EnthalpyTable = 8
+    DensityTable = 9
+    PowerLawK = 10
+    PowerLawN = 11
 End Enum
 
 ''' <summary>Used in DesignRequirementMgr.vb.</summary>
@@ -1342,18 +1348,20 @@ End Enum
 
 ''' <summary>Used in Fluid_Mod.vb.</summary>
 Public Enum FluidProperty
-    CPFluidDens
-    SolidDensity
-    CPFluidVisc
-    CPFluidSpecHeat
-    CPFluidThermCond
-    SaturationPressure
-    BulkModulus
-    RigidityCoef
-    YieldStress
-    CPFluidEnth
-    SlurryKConst
-    SlurryNConst
+    ' Fluid property indices, fluidPropertyTypeEnum's numbers: GetFluidPropertyText, which tests
+    ' these, is called with fluidPropertyTypeEnum values (DBManage_Fluid_Form.vb:948-965).
+    CPFluidDens = 0
+    CPFluidVisc = 1
+    CPFluidSpecHeat = 2
+    CPFluidThermCond = 3
+    SaturationPressure = 4
+    BulkModulus = 5
+    RigidityCoef = 6
+    YieldStress = 7
+    CPFluidEnth = 8
+    SlurryKConst = 10
+    SlurryNConst = 11
+    SolidDensity = 12 ' guessed: no fluid property index; past fluidPropertyMax (11), matches none
 End Enum
 
 ''' <summary>Used in SolveMod.45.vb.</summary>
@@ -1417,12 +1425,14 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_Module.2.vb, Workspace_Layers_Module.4.vb.</summary>
 Public Enum LayerObjectTypeEnum
-    LayerObjectTypeJunction
-    LayerObjectTypePipe
-    LayerObjectTypeAnnotation
-    Pipe
-    Junction
-    Annotation
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186),
+    ' 4 annotation (AnnotationMgr_Form.vb:202-210).
+    LayerObjectTypeJunction = 1
+    LayerObjectTypePipe = 2
+    LayerObjectTypeAnnotation = 4
+    Pipe = 2
+    Junction = 1
+    Annotation = 4
 End Enum
 
 ''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.11.vb, Insulation.vb and 4 more.</summary>
@@ -3277,8 +3287,9 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
 Public Enum ObjectLayerLibrary
-    LayOBJ_Pipe
-    LayOBJ_Junction
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186).
+    LayOBJ_Pipe = 2
+    LayOBJ_Junction = 1
 End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
@@ -3486,11 +3497,13 @@ End Enum
 
 ''' <summary>Used in PrimaryWindowTools.vb.</summary>
 Public Enum WindowNameEnum
-    Workspace
-    Input
-    Output
-    PlotTab
-    Visual
+    ' The primary windows as PrimaryWindowEnum and the layout lines number them (FileIO_Mod.6.vb:405-418:
+    ' 1 WS, 2 MD, 3 OP, 4 GR, 5 VR).
+    Workspace = 1
+    Input = 2
+    Output = 3
+    PlotTab = 4
+    Visual = 5
 End Enum
 
 ''' <summary>Used in Venturi_Form.6.vb.</summary>

@@ -114,4 +114,20 @@ Public Class EnumNumbersTests
         Assert.That(Path.Item1, [Is].EqualTo({1, 2}))
     End Sub
 
+    ' The window layout (Write_INI_Layout / Read_INI_Layout) stores the primary windows as 1 to 5
+    ' (PrimaryWindowEnum); GetPrimaryForm gives the window each number names.
+    <Test>
+    Public Sub LayoutWindowNumbersNameTheirWindows()
+        StartBehindLicenceCheck()
+        Dim Expected As New Dictionary(Of PrimaryWindowEnum, Windows.Forms.Form) From {
+            {PrimaryWindowEnum.WORKSPACE_WINDOW, FORMWorkspace}, {PrimaryWindowEnum.MODEL_DATA_WINDOW, FORMInput},
+            {PrimaryWindowEnum.OUTPUT_WINDOW, FORMOutput}, {PrimaryWindowEnum.GRAPH_RESULTS_WINDOW, FormGraphTabber},
+            {PrimaryWindowEnum.VISUAL_REPORT_WINDOW, FORMVisual}}
+        For Each Window In Expected
+            Dim Found As Windows.Forms.Form = Nothing
+            GetPrimaryForm(Window.Key, Found)
+            Assert.That(Found, [Is].SameAs(Window.Value), Window.Key.ToString())
+        Next
+    End Sub
+
 End Class
