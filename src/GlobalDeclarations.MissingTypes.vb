@@ -75,17 +75,20 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in HeatExchanger.5.vb.</summary>
     Public Enum CurveFitEnum
-        Polynomial1
-        Tabular1
+        Polynomial1 = 1 ' the heat exchanger's curve fit: 1 polynomial, 2 table (HeatExchanger.3.vb:55-67)
+        Tabular1 = 2
     End Enum
     ''' <summary>Used in CurveFit_Form.29.vb, Valve.9.vb.</summary>
     Public Enum CurveFitTypeEnum
-        CurveFitType_None
-        curvefitPolyUser
-        curvefitPolyFirstOrder
-        curvefitDatatable
-        CurveFitType_Polynomial
-        CurveFitType_Log
+        ' curvefittypeEnums codes: getCurveType gives the fluid polynomial (-3), the polynomial (1)
+        ' or the X-Y table (2) (CurveFit_Form.25.vb:577-589); a valve's log fit is -7, and its
+        ' "None" shows X-Y interpolated data (Valve.9.vb:243).
+        CurveFitType_None = 2
+        curvefitPolyUser = -3
+        curvefitPolyFirstOrder = 1
+        curvefitDatatable = 2
+        CurveFitType_Polynomial = 1
+        CurveFitType_Log = -7
     End Enum
     ''' <summary>Used in SOLVMOD2.4.vb.</summary>
     Public Enum DatabaseSource
@@ -284,8 +287,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.13.vb.</summary>
     Public Enum HRCurveFitTypeEnum
-        POLYNOMIAL_FIT
-        CANON_DATAFILE
+        POLYNOMIAL_FIT = 1 ' HeatRateCurveFitType: 1 polynomial, 2 data (HeatExchanger.12.vb:487-492)
+        CANON_DATAFILE = 2
     End Enum
     ''' <summary>Used in Pipe_Cls.4.vb.</summary>
     Public Enum HTResGroupEnum

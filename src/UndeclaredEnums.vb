@@ -1437,18 +1437,22 @@ End Enum
 
 ''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.11.vb, Insulation.vb and 4 more.</summary>
 Public Enum CurveFitTypeEnum
-    fitPolynomial
-    PointPairs
-    cfEquation
-    cfXY
-    iPolynomial5
-    RawData
-    TypeNoCurveFit
-    TypeXY
-    HighPolynomial12th
-    CurveFit_Table
-    CurveFitTypePolynomial
-    CurveFitTypeTable
+    ' Curve-fit codes as the objects store them (curvefittypeEnums): 1 polynomial and 2 X-Y data for
+    ' pumps (SolveMod.77.vb:126-132, Pump.10.vb:278), heat exchangers (HeatExchanger.3.vb:55-67)
+    ' and insulation (InsulationMaterialThermal.vb:320-382); a fluid's polynomial is -3
+    ' (SOLVMOD2.15.vb:851 tests -3 where SOLVMOD2.16.vb:21 tests HighPolynomial12th), its table 2.
+    fitPolynomial = 1
+    PointPairs = 2
+    cfEquation = 1
+    cfXY = 2
+    iPolynomial5 = 1
+    RawData = 2
+    TypeNoCurveFit = 1 ' shows the fit's constants (Pump.17.vb:119)
+    TypeXY = 2
+    HighPolynomial12th = -3
+    CurveFit_Table = 2
+    CurveFitTypePolynomial = 1
+    CurveFitTypeTable = 2
 End Enum
 
 ''' <summary>Used in CommonFiles.vb, Fluid_Mod.vb, MDI_Form.11.vb and 3 more.</summary>
@@ -1508,28 +1512,34 @@ End Enum
 
 ''' <summary>Used in EPANetFile.3.vb, Pump.6.vb, Solver3.vb.</summary>
 Public Enum PumpTypes
-    CurveTypeSetting
-    Centrifugal
-    PDPump
-    DefaultPump
-    FixedFlow
-    FixedFlowRate
-    FixedHead
-    FixedPressureRise
-    FixedPRRatio
-    typePump
-    typeCompressor
+    ' The pump's PumpType codes (SolveMod.46.vb:448-461): 0 the curve pump, 1 fixed volume flow, 2
+    ' fixed mass flow, 3 fixed head, 4 fixed pressure rise, 5 the unitless ratio, 6 the
+    ' displacement pump whose flow is volume times density.
+    CurveTypeSetting = 0
+    Centrifugal = 0
+    PDPump = 6
+    DefaultPump = 0
+    FixedFlow = 1
+    FixedFlowRate = 2
+    FixedHead = 3
+    FixedPressureRise = 4
+    FixedPRRatio = 5
+    ' Guessed: no code shows these codes (the numbers they had).
+    typePump = 9
+    typeCompressor = 10
 End Enum
 
 ''' <summary>Used in Pump.6.vb.</summary>
 Public Enum PumpControlTypes
-    ControlFlowVolume
-    ControlFlowMass
-    ControlDischargeEGL
-    ControlDischargePressureStagnation
-    ControlSuctionEGL
-    ControlSuctionPressureStagnation
-    ControlSpeed
+    ' The pump's ControlType, PumpCtrlTypeEnum's codes; no control (0) is the speed the pump runs at
+    ' (Pump.8.vb:56: type 0 with control 0 takes a speed).
+    ControlFlowVolume = 1
+    ControlFlowMass = 2
+    ControlDischargeEGL = 3
+    ControlDischargePressureStagnation = 4
+    ControlSuctionEGL = 5
+    ControlSuctionPressureStagnation = 6
+    ControlSpeed = 0
 End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb, SolveMod.86.vb.</summary>
@@ -2924,27 +2934,32 @@ End Enum
 
 ''' <summary>Used in ControlValve_Form.3.vb, JoinManager.vb, Optimization_Mod.9.vb and 5 more.</summary>
 Public Enum specialConditionEnum
-    noflowAFT
-    ClosedPipe
-    ClosedJunction
-    DisconnectedJunction
-    Normal
-    Closed
-    Open_Renamed
-    specialConditionNone
-    specialConditionFailedClosed
-    specialConditionFailedOpen
-    specialConditionLinestart
-    specialConditionFailingPressureBoundary
-    specialConditionIgnoreRelief
-    ConditionNone
-    ConditionClosed
-    ConditionOpen
-    GSA
-    PMP_Off
-    SpecialConditionXTSPRV
-    SPECIALCOND_OPEN
-    SPECIALCOND_CLOSED
+    ' Pipe and junction SpecialCondition (and SpecialConditionSolver) codes, SpecCondEnum's: 0 none,
+    ' 1 closed, 2 open (the model data text "None"/"Closed"/"Open", Pipe_Cls.15.vb:90-96; the
+    ' pump's "Off With No Flow"/"Off With Flow Through", Pump.17.vb:45-55; the closed symbol,
+    ' Optimization_Mod.9.vb:136-251; SolveMod.78.vb: solver condition 1 is a closed period).
+    Normal = 0
+    Closed = 1
+    Open_Renamed = 2
+    ConditionNone = 0
+    ConditionClosed = 1
+    ConditionOpen = 2
+    ClosedPipe = 1
+    ClosedJunction = 1
+    SPECIALCOND_OPEN = 2
+    SPECIALCOND_CLOSED = 1
+    ' Guessed: no code shows these codes (the numbers they had).
+    noflowAFT = 0
+    DisconnectedJunction = 3
+    specialConditionNone = 7
+    specialConditionFailedClosed = 8
+    specialConditionFailedOpen = 9
+    specialConditionLinestart = 10
+    specialConditionFailingPressureBoundary = 11
+    specialConditionIgnoreRelief = 12
+    GSA = 16
+    PMP_Off = 17
+    SpecialConditionXTSPRV = 18
 End Enum
 
 ''' <summary>Used in Bend_Form.2.vb, GeneralComponent_Form_PART6.vb, Optimization_Mod.5.vb and 1 more.</summary>
@@ -3243,8 +3258,8 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum PumpCurveFitTypeEnum
-    Coefficients
-    XYData
+    Coefficients = 1 ' pump curve fits: 1 polynomial, 2 X-Y data (SolveMod.77.vb:126-132)
+    XYData = 2
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -4394,18 +4409,23 @@ End Enum
 
 ''' <summary>Used in AFTGraphFunctions.2.vb, Optimization_Mod.18.vb, Pump.17.vb and 2 more.</summary>
 Public Enum controlTypeEnum
-    IfAbove
-    IfBelow
-    Always
-    ctCONTROL_SPEED
-    ctCONTROL_DISCHARGE_HEAD
-    ctCONTROL_FLOW
-    ctNONE
-    ctCONTROL_MASS_FLOW
-    ctCONTROL_DISCHARGE_PRESS
-    ctCONTROL_SUCTION_PRESS
+    ' The pump's ControlIfExceeded, PumpExceedCtrlEnum's codes (0 always, 1 above, 2 below).
+    IfAbove = 1
+    IfBelow = 2
+    Always = 0
+    ' The pump's ControlType, PumpCtrlTypeEnum's codes (0 none, 1 volume flow, 2 mass flow,
+    ' 3 discharge head, 4 discharge pressure, 6 suction pressure); the control for volume flow
+    ' (SOLVMOD2.10.vb:545) is 1.
+    ctNONE = 0
+    ctCONTROL_FLOW = 1
+    ctCONTROL_MASS_FLOW = 2
+    ctCONTROL_DISCHARGE_HEAD = 3
+    ctCONTROL_DISCHARGE_PRESS = 4
+    ctCONTROL_SUCTION_PRESS = 6
+    FlowControl = 1
+    ' Guessed from here on: no code shows these codes (numbered past PumpCtrlTypeEnum's 7).
+    ctCONTROL_SPEED = 8
     TYPE_CURVE_PAIR
-    FlowControl
     CentrifugalFlowControl
     ControlCurve
     PressureRatio
@@ -4672,8 +4692,10 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.27.vb.</summary>
 Public Enum UnitsMassMoleFractionsEnum
-    langMoleFraction
-    langMassFraction
+    ' ConcentrationBasisEnum's 1 mass, 2 mole: mole input is switched with MixType 2, which
+    ' multiplies by the molecular weights as langMoleFraction does (SOLVMOD2.27.vb:65-101).
+    langMoleFraction = 2
+    langMassFraction = 1
 End Enum
 
 ''' <summary>Used in Output_Mod.3.vb.</summary>
@@ -5751,8 +5773,8 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
 Public Enum MixtureFractionUnits
-    MixtureMassFraction
-    MixtureMoleFraction
+    MixtureMassFraction = 1 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
+    MixtureMoleFraction = 2
 End Enum
 
 ''' <summary>Used in EPANetFile.3.vb.</summary>
@@ -7167,12 +7189,12 @@ End Enum
 
 ''' <summary>Used in RefProp.vb.</summary>
 Public Enum FractionUnits
-    Mole_Mole_3
+    Mole_Mole_3 = 2 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
 End Enum
 
 ''' <summary>Used in ComponentData.11.vb, RefProp.vb.</summary>
 Public Enum FractionType
-    Percent
+    Percent = 2 ' a new model's FractionUnitsType: "2 = mole based (default)" (FluidPropertiesData.vb:679-681)
 End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
