@@ -20,6 +20,34 @@ Partial Class SizingConfigPanel_Form
         End If
     End Sub
 
+    ''' <summary>
+    ''' Shows the page of the step just checked in the upper panel, where the program finds its pages
+    ''' by name (ReloadActiveSizingPanel, FinalizeDesignRequirements), in place of the page shown
+    ''' before, with the step's description below. Checking the current step again reloads its page.
+    ''' </summary>
+    Private Sub PNL_SizingButtonPanel_ButtonChecked(sender As Object, e As DevExpress.XtraBars.Docking2010.ButtonEventArgs) Handles PNL_SizingButtonPanel.ButtonChecked
+        If SuppressCheckEvent Then Exit Sub
+        PreviousButton = CurrentButton
+        CurrentButton = CType(e.Button.Properties.Tag, sizingpanelButtonsEnum)
+        Dim Page As Control
+        Select Case CurrentButton
+            Case sizingpanelButtonsEnum.sizingpanelObjective : Page = New SizingObjective_UC
+            Case sizingpanelButtonsEnum.sizingpanelSizeCostAssignments : Page = New SizingCostAssignments_UC
+            Case sizingpanelButtonsEnum.sizingpanelCandidateSets : Page = New SizingCandidateSets_UC
+            Case sizingpanelButtonsEnum.sizingpanelDesignRequirements : Page = New SizingDesignRequirements_UC
+            Case sizingpanelButtonsEnum.sizingpanelCostDB : Page = New SizingCostDatabase_UC
+            Case sizingpanelButtonsEnum.sizingpanelSizingMethod : Page = New SizingMethod_UC
+            Case sizingpanelButtonsEnum.sizingpanelDependentDesignCases : Page = New SizingDependentDesignCase_UC
+            Case Else : Page = New SizingSummary_UC
+        End Select
+        Do While SplitContainerControl1.Panel1.Controls.Count > 0
+            SplitContainerControl1.Panel1.Controls(0).Dispose()
+        Loop
+        Page.Dock = DockStyle.Fill
+        SplitContainerControl1.Panel1.Controls.Add(Page)
+        FillDescriptionText(CurrentButton)
+    End Sub
+
     Private Sub SCL_SizingButtons_Resize(sender As Object, e As EventArgs) Handles SCL_SizingButtons.Resize
     End Sub
 

@@ -622,6 +622,7 @@ End Sub
     ''' </summary>
     Private Sub SizingObjectiveUC_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         LoadFlag = True
+        SetupCostTypesGrid()
         Load_Time_Long_Units(CMB_SystemLifeUnits)
         Load_Time_Long_Units(CMB_RatePerPeriod)
         Load_Monetary_Units(CMB_EnergyMonetaryUnit)
@@ -679,6 +680,38 @@ End Sub
         SetSizingLevelButtonColors()
         LockStatusChanged()
         LoadFlag = False
+    End Sub
+
+    ''' <summary>
+    ''' Lays out the cost grid as its handlers read it: rows 2, 3, 5 and 6 hold material,
+    ''' installation, energy and maintenance (costSelectionMtxCostCatEnum) under the initial and
+    ''' recurring cost headings of rows 1 and 4; columns 1 to 3 are sized, cost report only and not
+    ''' included (costGridColEnum). Each cost row has the column of its stored level checked, the
+    ''' reverse of GridSelectionChanged.
+    ''' </summary>
+    Private Sub SetupCostTypesGrid()
+        Dim CostRows() As costSelectionMtxCostCatEnum = {costSelectionMtxCostCatEnum.Material, costSelectionMtxCostCatEnum.Installation, costSelectionMtxCostCatEnum.Energy, costSelectionMtxCostCatEnum.Maintenance}
+        Dim Levels() As optlevelEnum = {OptimizationData.MaterialOptLevel, OptimizationData.InstallOptLevel, OptimizationData.EnergyOptLevel, OptimizationData.MaintOptLevel}
+        With GRD_CostTypes
+            .Rows = 7
+            .Cols = 4
+            .FixedRows = 1
+            .FixedCols = 1
+            .TextMatrix(0, costGridColEnum.Sized) = "Sized"
+            .TextMatrix(0, costGridColEnum.ReportOnly) = "Cost Report Only"
+            .TextMatrix(0, costGridColEnum.NotIncluded) = "Not Included"
+            .TextMatrix(1, 0) = "Initial Costs"
+            .TextMatrix(4, 0) = "Recurring Costs"
+            For i As Integer = 0 To 3
+                .TextMatrix(CostRows(i), 0) = "    " & CostRows(i).ToString()
+                Dim CheckedCol As costGridColEnum = costGridColEnum.NotIncluded
+                If Levels(i) = optlevelEnum.optlevelDiscrete Then CheckedCol = costGridColEnum.Sized
+                If Levels(i) = optlevelEnum.optlevelCostReportOnly Then CheckedCol = costGridColEnum.ReportOnly
+                For Col As Integer = costGridColEnum.Sized To costGridColEnum.NotIncluded
+                    SetGridRadioButtonState(GRD_CostTypes, If(Col = CheckedCol, CellCheckedSettings.Checked, CellCheckedSettings.Unchecked), CostRows(i), Col)
+                Next
+            Next
+        End With
     End Sub
 
     ''' <summary>

@@ -55,6 +55,8 @@ Namespace DevExpress.XtraBars.Docking2010
         Private _visible As Boolean = True
 
         Friend Event Changed As EventHandler
+        ''' <summary>The arguments of Changed when the check state changed (the others only redraw).</summary>
+        Friend Shared ReadOnly CheckChange As New EventArgs()
 
         Public Sub New()
         End Sub
@@ -142,7 +144,7 @@ Namespace DevExpress.XtraBars.Docking2010
             Set(value As Boolean)
                 If _checked = value Then Return
                 _checked = value
-                RaiseEvent Changed(Me, EventArgs.Empty)
+                RaiseEvent Changed(Me, CheckChange)
             End Set
         End Property
 
@@ -287,11 +289,13 @@ Namespace DevExpress.XtraBars.Docking2010
                 If c.Tag Is sender Then ShowButton(c, DirectCast(sender, WindowsUIButton))
             Next
             Dim b As WindowsUIButton = DirectCast(sender, WindowsUIButton)
-            If _updating OrElse b.ButtonStyle <> ButtonStyle.CheckButton Then Return
+            If _updating OrElse e IsNot WindowsUIButton.CheckChange OrElse b.ButtonStyle <> ButtonStyle.CheckButton Then Return
             _updating = True
             Try
                 If b.Checked Then
-                    ' Checking a button of a group unchecks the others of that group.
+                    ' Checking a button of a group unchecks the others of that group, after the
+                    ' checked button's event (a handler of the unchecked one sees the new choice).
+                    RaiseEvent ButtonChecked(Me, New ButtonEventArgs(b))
                     If b.GroupIndex >= 0 Then
                         For Each other As WindowsUIButton In Buttons
                             If other IsNot b AndAlso other.GroupIndex = b.GroupIndex AndAlso other.Checked Then
@@ -300,7 +304,6 @@ Namespace DevExpress.XtraBars.Docking2010
                             End If
                         Next
                     End If
-                    RaiseEvent ButtonChecked(Me, New ButtonEventArgs(b))
                 Else
                     RaiseEvent ButtonUnchecked(Me, New ButtonEventArgs(b))
                 End If
