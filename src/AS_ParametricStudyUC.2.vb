@@ -332,8 +332,9 @@ Partial Friend Class AS_ParametricStudyUC
         End If
 
         If Not flag Then
-            ' The fallback when no stored index matches, for example after a delete.
-            TREE_Variables.FocusedNode = TREE_Variables.FindNodeByID(-1)
+            ' The fallback when no stored index matches, for example after a delete: the
+            ' Independent Variables row, whose key (not node Id) is -1.
+            TREE_Variables.FocusedNode = TREE_Variables.FindNodeByKeyID(-1)
         End If
 
         Dim focusedItem = CType(TREE_Variables.GetDataRecordByNode(TREE_Variables.FocusedNode), ParameterDataViewItem)

@@ -244,9 +244,9 @@ Partial Public Class AnalysisSetup_Form
     End Sub
 
     Private Sub AnalysisSetup_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing with the window X takes the same restore path as Cancel. Other close reasons
-        ' skip it.
-        If e.CloseReason = CloseReason.UserClosing Then
+        ' Closing with the window X takes the same restore path as Cancel. Other close reasons,
+        ' and the close that OK makes (Mono raises FormClosing from its Dispose), skip it.
+        If e.CloseReason = CloseReason.UserClosing AndAlso DialogResult <> DialogResult.OK Then
             BTN_Cancel_Click(Nothing, Nothing) 'User pressed X in upper corner of window.
         End If
         MyBase.Dispose()

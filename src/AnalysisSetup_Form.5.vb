@@ -145,7 +145,8 @@ Partial Public Class AnalysisSetup_Form
         ' new settings.
         Workspace_Layers_Module.ApplyScenarioComparisonLayer()
         Workspace_Layers_Module.ApplyDesignAlertLayer()
-        ' close the form
+        ' close the form (as OK, so that the close handler does not take Cancel's path)
+        DialogResult = DialogResult.OK
         Me.Dispose()
 
     End Sub

@@ -695,9 +695,10 @@ Partial Module CommonControls
         Next
 
         ' Exceptions from Dispose are swallowed, so a failing control does not stop the rest
-        ' of the cleanup.
+        ' of the cleanup. A control already disposed (this runs from its Disposed event, which
+        ' Mono raises again on each Dispose call) is not disposed again.
         Try
-            sourcecontainer.Dispose()
+            If Not sourcecontainer.IsDisposed Then sourcecontainer.Dispose()
         Catch ex As Exception
         End Try
 

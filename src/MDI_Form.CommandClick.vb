@@ -480,6 +480,8 @@ Partial Friend Class MDI_Form
 			Case Item Is tb_Analysis_Slurry_Settling
 				SlurryModulesAccess = slurrymodulesAccessEnum.slurrymodulesSettling
 				MNU_AnalysisSlurry()
+			Case Item Is tb_Analysis_CostSettings
+				Call New AnalysisSetup_Form(AnalysisSetup.Section.CostSettings, False).ShowDialog()
 			Case Item Is tb_Analysis_OptimizationControl, Item Is tb_OptimizationControlO
 				MNU_AnalysisOptimization()
 			Case Item Is tb_Analysis_ExtendedOpt

@@ -114,6 +114,10 @@ ErrHandler:
             SetOutputParamFromName(JctSpecialParams(Special), Special.ToString, GetType(String))
         Next
 
+        ' The catalogue's output entries take their names and applicability from these tables, and
+        ' the first use of the catalogue above built it from the placeholders: build it again.
+        APIParamObjInfos = APIGenerateInfos()
+
         Exit Sub
 ErrHandler:
         HandleError(True, "FillOutputParamTablesFromCatalogue", Err.Number, Err.Description, "Output_Mod")

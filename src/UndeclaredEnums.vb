@@ -1294,24 +1294,34 @@ Public Enum UnitTypesEnum
 End Enum
 
 ''' <summary>Used in AnalysisSetup/ForcesData.vb.</summary>
+''' <remarks>
+''' Slots of DOTCtrlData, filled 1 to 29 in Optimization_Mod.31.vb (slot 0 unused). Evidence: the
+''' first four reals checked >= 0 are the four ParamIsReal tolerance slots 5-8 in order; the counts
+''' checked > 0 are the ParamIsInteger iteration slots 1-4 (1 "Maximum Iterations", 3 "Maximum
+''' Sub-Problem Iterations") and the integer counts 13, 14; BetaInitial = 1 is the Beta goal seek
+''' method (slot 26, stored from CMB_GoalSeekingMethod), BetaDivisor the beta, -1 automatic (27);
+''' PrintLevel the print level 0-7 (18), ScaledDerivatives the gradient method (20),
+''' ScaledDesignVariables the design variable scaled value (21), GoalWght the goal weighting (24),
+''' MaxIterSeqConvg the slot Initialize sets to 1, its compared default (25).
+''' </remarks>
 Public Enum DOTindex
-    GoalTolerance
-    GoalWeight
-    GoalObjTermination
-    DerCorrTermination
-    MaxIterations
-    MaxFuncCalls
-    MaxSubIterations
-    MaxSubIterDivisor
-    MaxAllowFeasSubIter
-    UnattnProgresTerm
-    BetaInitial
-    BetaDivisor
-    GoalWght
-    PrintLevel
-    MaxIterSeqConvg
-    ScaledDesignVariables
-    ScaledDerivatives
+    GoalTolerance = 5
+    GoalWeight = 6
+    GoalObjTermination = 7
+    DerCorrTermination = 8
+    MaxIterations = 1
+    MaxFuncCalls = 2
+    MaxSubIterations = 3
+    MaxSubIterDivisor = 4
+    MaxAllowFeasSubIter = 13
+    UnattnProgresTerm = 14
+    BetaInitial = 26
+    BetaDivisor = 27
+    GoalWght = 24
+    PrintLevel = 18
+    MaxIterSeqConvg = 25
+    ScaledDesignVariables = 21
+    ScaledDerivatives = 20
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
