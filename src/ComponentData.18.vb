@@ -212,7 +212,6 @@ Partial Module ComponentData
       objtypeAscii = 150
       objtypeJBranch = 151
       objtypeCJct = 152
-      objtypeJunction = 153
       objtypeLoss = 154
       objtypeNone = 155
       objtypeSupplyBoundary = 156

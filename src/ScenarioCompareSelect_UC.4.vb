@@ -18,7 +18,7 @@ Partial Public Class ScenarioCompareSelect_UC
         Initialize_GRD(GRD_ShowJcts)
 
         '... Sets up major section header in pipes
-        AddCheckBoxGridHeaderSection(GRD_ShowPipes, "Pipes", 0, 0)
+        AddCheckBoxGridHeaderSection(GRD_ShowPipes, "Pipes", 0, 0, True)
 
         ' Keyed by pipe number so the rows appear in number order. A duplicate number would make
         ' Add throw.
@@ -45,7 +45,7 @@ Partial Public Class ScenarioCompareSelect_UC
         '... Sets up major section header in junctions
         For Each Item1 As KeyValuePair(Of String, Integer) In JctTypeName
             ' A header is added for every type, even one with no junctions in the model.
-            AddCheckBoxGridHeaderSection(GRD_ShowJcts, Item1.Key, 0, 0)
+            AddCheckBoxGridHeaderSection(GRD_ShowJcts, Item1.Key, 0, 0, True)
 
             '... Enter junction types
             FoundJcts = New SortedList(Of Integer, String)

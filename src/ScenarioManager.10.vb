@@ -16,7 +16,8 @@ Partial Friend Class ScenarioManager
 
         If EXE_Mode Then On Error Resume Next
 
-        If ObjType = ComponentData.objtypesEnum.objtypeJunction Then
+        ' Callers pass 1 for a junction and 2 for a pipe (objtypeJct, objtypePipe).
+        If ObjType = ComponentData.objtypesEnum.objtypeJct Then
             For i = 1 To NumParentJcts
                 If mvarParentJctTags(i) = ObjTag Then
                     FindParentArrayIndex = i

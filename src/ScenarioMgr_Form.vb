@@ -765,12 +765,13 @@ Friend Class ScenarioMgr_Form
             If e.State = TreeNodeStates.Selected Then nodeColor = SystemColors.ControlText
 
             ' Nodes whose scenario has an output file are drawn blue, or in ControlText when
-            ' selected. Nodes without an output file are always drawn in ControlText.
+            ' selected. Nodes without an output file are always drawn in ControlText. A colour is
+            ' set only when it changes: setting it draws the tree again.
             If ScenarioIndex > 0 Then
                 If ScenarioMgr.Scenario(ScenarioIndex).DoesOutFileExist() Then
-                    e.Node.ForeColor = nodeColor
+                    If e.Node.ForeColor <> nodeColor Then e.Node.ForeColor = nodeColor
                 Else
-                    e.Node.ForeColor = SystemColors.ControlText
+                    If e.Node.ForeColor <> SystemColors.ControlText Then e.Node.ForeColor = SystemColors.ControlText
                 End If
             End If
         Catch ex As Exception

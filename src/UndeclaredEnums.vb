@@ -4577,7 +4577,9 @@ End Enum
 
 ''' <summary>Used in Scenario.15.vb.</summary>
 Public Enum eObjType
-    pType
+    ' A pipe is object type 2, as GetObjTag, FindParentArrayIndex (objtypesEnum.objtypePipe) and
+    ' the scenario routines' literal 2 for pipes take it.
+    pType = 2
 End Enum
 
 ''' <summary>Used in AFTGraphFunctions.vb.</summary>

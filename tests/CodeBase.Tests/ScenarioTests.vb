@@ -1,0 +1,97 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' The scenario manager from the menus on a small model built through the API (issue 25): a
+''' child made, switched to and back, each scenario keeping its own values, compared with its
+''' parent. Tests begin behind the licence check (ProgramStart).
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class ScenarioTests
+
+    <TearDown>
+    Public Sub NewModel()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
+    ''' <summary>Opens pipe 1's window as a double-click does and sets its length in feet.</summary>
+    Private Shared Sub EditPipeLength(ByVal Length As String)
+        Dim Log = RunWithDialogs(Sub() FORMWorkspace.LIN_Pipe_DblClick(1, 0, 1), Function(F) PipeEditTests.SetLengthAndOK(F, Length, "feet"))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+    End Sub
+
+    ''' <summary>View > Scenario Manager; Act runs on its window.</summary>
+    Private Shared Sub InScenarioManager(ByVal Act As Action(Of ScenarioMgr_Form), ByVal JobName As String)
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_View_ScenarioManager.PerformClick(),
+            Function(F)
+                If TypeOf F Is General_Textbox_Form Then
+                    CType(F, General_Textbox_Form).TXT_Name.Text = "Child"
+                    CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                    Return True
+                End If
+                If Not TypeOf F Is ScenarioMgr_Form Then Return False
+                Act(CType(F, ScenarioMgr_Form))
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null, JobName)
+        Assert.That(Log.Messages, [Is].Empty, JobName)
+    End Sub
+
+    Private Shared ReadOnly Property PipeLength As Single
+        Get
+            Return PipeObj(PipeIndexFromTag(1)).LengthTotal
+        End Get
+    End Property
+
+    ' Issue 25 (3, 4, 5): the scenario manager makes a child of the base scenario, switches to it
+    ' and back (and View > Last Scenario), each keeping its own pipe length; Tools > Compare
+    ' Scenarios > Current vs. Parent shows both lengths.
+    <Test>
+    Public Sub ScenarioSwitchKeepsEachScenariosValues()
+        PipeEditTests.BuildOnePipeModel()
+        EditPipeLength("100")
+        InScenarioManager(Sub(M)
+                              M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0)
+                              AnswerNested(Sub() M.BTN_NewScenario.PerformClick())
+                              M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0).Nodes(0)
+                              M.BTN_SwitchToScenario.PerformClick()
+                          End Sub, "child made and switched to")
+        Assert.That(ScenarioMgr.CurrentPathName, [Does].EndWith("Child"))
+        Assert.That(PipeLength, [Is].EqualTo(100).Within(0.001))
+        EditPipeLength("250")
+        InScenarioManager(Sub(M)
+                              M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0)
+                              M.BTN_SwitchToScenario.PerformClick()
+                          End Sub, "switched back")
+        Assert.That(PipeLength, [Is].EqualTo(100).Within(0.001))
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_View_LastScenario.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty, "last scenario")
+        Assert.That(ScenarioMgr.CurrentPathName, [Does].EndWith("Child"))
+        Assert.That(PipeLength, [Is].EqualTo(250).Within(0.001))
+
+        Dim Grid As New List(Of String)
+        Log = RunWithDialogs(Sub() FORMMDI.tb_Tools_MeVsParent.PerformClick(),
+            Function(F)
+                Dim C = TryCast(F, ScenarioCompare_Form)
+                If C Is Nothing Then Return False
+                ' Current vs. Parent compares as the window loads; its grid is read once shown.
+                Dim Read As Action = Sub()
+                                         With C.AncestralDataView.GRD_AncestralData
+                                             For r = 0 To .Rows - 1
+                                                 Grid.Add(String.Join("|", Enumerable.Range(0, .Cols).Select(Function(k) .TextMatrix(r, k))))
+                                             Next
+                                         End With
+                                         C.Close()
+                                     End Sub
+                If C.AncestralDataView.Visible Then Read() Else AddHandler C.Shown, Sub() C.BeginInvoke(Read)
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty, "compare")
+        Assert.That(Grid, Has.Some.EndsWith("|Base Scenario|Child"))
+        Assert.That(Grid, Has.Some.EndsWith("|100 feet|250 feet"))
+    End Sub
+
+End Class
