@@ -78,8 +78,9 @@ Partial Module AFTAPI
             'Set the host up and Add Metadata
             'Start a self-hosted version of the API on the base address
             AFTControlServiceHost = New ServiceModel.ServiceHost(GetType(AFTAPIService), New Uri() {BaseAddressURI}) 'Build the host.
-            mdesc.MetadataExporter.PolicyVersion = PolicyVersion.Policy15 'This line fixed an error where the client couldn't find the dll for ServiceInfo
+            mdesc.MetadataExporter.GetType().GetProperty("PolicyVersion")?.SetValue(mdesc.MetadataExporter, PolicyVersion.Policy15) 'This line fixed an error where the client couldn't find the dll for ServiceInfo; set where the framework has it (Mono's MetadataExporter has no PolicyVersion)
             AFTControlServiceHost.Description.Behaviors.Add(mdesc)
+            AFTControlServiceHost.Description.Behaviors.Add(New WindowThreadBehavior) 'Operations run on this (the windows') thread, as the framework does by default; Mono does not
 
             'Check whether the current user is an administrator
             Dim securityIdentifier As Object = System.Security.Principal.WindowsIdentity.GetCurrent()
@@ -442,6 +443,7 @@ Partial Module AFTAPI
 
 
         Public Function AFTAPIGetAllObjects() As String Implements IAFTAPI.AFTAPIGetAllObjects
+            ReturnXML = New XMLStringWriter
             ReturnXML.BeginElement("Result", True, Nothing)
             ReturnXML.AddFullElement("version", "1.0", Nothing)
             Dim i As Integer
