@@ -277,6 +277,14 @@ Namespace C1.Win.C1FlexGrid
             End Get
         End Property
 
+        ''' <summary>Whether every corner of the range lies in the grid.</summary>
+        Public ReadOnly Property IsValid As Boolean
+            Get
+                Return _grid IsNot Nothing AndAlso TopRow >= 0 AndAlso LeftCol >= 0 AndAlso
+                    BottomRow < _grid.RowList.Count AndAlso RightCol < _grid.ColList.Count
+            End Get
+        End Property
+
         Public ReadOnly Property IsSingleCell As Boolean
             Get
                 Return r1 = r2 AndAlso c1 = c2
@@ -297,6 +305,8 @@ Namespace C1.Win.C1FlexGrid
                 Return _grid.GetCellValue(TopRow, LeftCol)
             End Get
             Set(value As Object)
+                ' A range reaching outside the grid is left as it is.
+                If Not IsValid Then Return
                 For r = TopRow To BottomRow
                     For c = LeftCol To RightCol
                         _grid.SetCellValue(r, c, value)

@@ -15,20 +15,20 @@ Public Class ModelFileTests
     Public Sub MakeFolder()
         StartBehindLicenceCheck()
         mStartFolder = Environment.CurrentDirectory
-        mFolder = Path.Combine(Path.GetTempPath(), "modelfile-" & Guid.NewGuid().ToString("N"))
+        ' One folder, kept: the file windows start in the last folder they showed, which must remain.
+        mFolder = Path.Combine(Path.GetTempPath(), "modelfile-tests")
         Directory.CreateDirectory(mFolder)
     End Sub
 
     <TearDown>
-    Public Sub NewModelAndRemoveFolder()
+    Public Sub NewModelAndRemoveFiles()
         ' Later tests start from a new, saved model (File > New, which also drops this file's lock).
         ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
         RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
         Environment.CurrentDirectory = mStartFolder
-        Try
-            Directory.Delete(mFolder, True)
-        Catch
-        End Try
+        For Each FilePath As String In Directory.GetFiles(mFolder)
+            File.Delete(FilePath)
+        Next
     End Sub
 
     ' A model of three junctions and two pipes, each with its own name, built on the workspace.
