@@ -115,9 +115,12 @@ Friend Enum RemoteSensingLocationTypeConstants
     Outlet = 1
 End Enum
 
-''' <summary>Kind of object a scenario tag register holds. Numbers: guess.</summary>
+''' <summary>
+''' Kind of object a scenario tag register holds: TagRegistry compares 2 for pipes and 1 for
+''' junctions (as objtypesEnum).
+''' </summary>
 Friend Enum RegisterTypeEnum
-    Pipe = 0
+    Pipe = 2
     Junction = 1
 End Enum
 

@@ -95,4 +95,38 @@ Public Class PipeEditTests
         Assert.That(PipeObj(PipeIndexFromTag(1)).NumLengthSegments, [Is].EqualTo(0))
     End Sub
 
+    ''' <summary>The model's objects as numbers and what the workspace diagram holds.</summary>
+    Private Shared Function ModelState() As String
+        Dim Doc = FORMWorkspace.DiagramWS.Document
+        Return String.Join(";", Enumerable.Range(1, MaxJctIndex).Select(Function(i) "J" & JctObj(i).Number & If(Doc.Contains(JctObj(i).GoJunction), "", "?"))) & "|" &
+               String.Join(";", Enumerable.Range(1, MaxPipeIndex).Select(Function(i) "P" & PipeObj(i).Number & If(Doc.Contains(PipeObj(i).GoPipe), "", "?"))) & "|" &
+               Doc.Cast(Of Northwoods.Go.GoObject).Count(Function(o) o IsNot WorkspacePrePasteObject)
+    End Function
+
+    ' Issue 25 (6): Edit > Paste of a copied pipe and its junctions, then Undo, then Redo, each
+    ' leaves the model as it was before that step, with no message.
+    <Test>
+    Public Sub PasteThenUndoThenRedo()
+        BuildOnePipeModel()
+        Dim Before As String = ModelState()
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Edit_SelectAll.PerformClick()
+                                     FORMMDI.tb_Edit_Copy.PerformClick()
+                                     FORMMDI.tb_Edit_Paste.PerformClick()
+                                     ' The pasted copy stands over the original: it is dragged clear and its Paste button clicked.
+                                     Dim Ghost = WorkspacePrePasteObject
+                                     Ghost.Top += 300
+                                     Ghost.OfType(Of Northwoods.Go.GoButton).First(Function(B) B.Text.Trim = "Paste").OnSingleClick(Nothing, FORMWorkspace.DiagramWS)
+                                 End Sub)
+        Dim Pasted As String = ModelState()
+        Assert.That(Log.Messages, [Is].Empty, "paste")
+        Assert.That({MaxJctIndex, MaxPipeIndex}, [Is].EqualTo({4, 2}))
+        Log = RunWithDialogs(Sub() FORMMDI.tb_Workspace_Undo.PerformClick())
+        Assert.That(Log.Messages, [Is].Empty, "undo")
+        Assert.That(ModelState(), [Is].EqualTo(Before))
+        Log = RunWithDialogs(Sub() FORMMDI.tb_Workspace_Redo.PerformClick())
+        Assert.That(Log.Messages, [Is].Empty, "redo")
+        Assert.That(ModelState(), [Is].EqualTo(Pasted))
+    End Sub
+
 End Class
