@@ -441,18 +441,23 @@ End Enum
 
 ''' <summary>Used in Directed_Graph.vb, SOLVMOD2.10.vb, SOLVMOD2.28.vb and 2 more.</summary>
 Public Enum PipeEndEnum
-    PipeEndK = 2 ' = CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2)
+    ' A pipe's two ends, as CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2): JctIndexAtPipeEnd
+    ' reads 1 as the upstream and 2 as the downstream end (Pipe_Cls.2.vb:223), the end outputs are
+    ' indexed 1 (inlet) and 2 (outlet), and a junction's PipeIndex(1) and (2) are its inlet and
+    ' outlet pipes (SOLVMOD2.10.vb:207-215).
+    PipeEndK = 2
     PipeEndJ = 1
-    UpstreamEnd
-    DownstreamEnd
-    pipeEndTmin
-    pipeEndTout
-    pipeEndPmin
-    pipeEndPout
-    FromNode
-    ToNode
-    PipeInput
-    PipeOutput
+    UpstreamEnd = 1
+    DownstreamEnd = 2
+    FromNode = 1
+    ToNode = 2
+    PipeInput = 1
+    PipeOutput = 2
+    ' Guessed: MaxMinPipePress ranges (SOLVMOD2.28.vb:229-233); which range each means is not shown.
+    pipeEndTmin = 4
+    pipeEndTout = 5
+    pipeEndPmin = 6
+    pipeEndPout = 7
 End Enum
 
 ''' <summary>Used in HeatExchanger.11.vb, Pump.21.vb.</summary>
@@ -1294,24 +1299,34 @@ Public Enum UnitTypesEnum
 End Enum
 
 ''' <summary>Used in AnalysisSetup/ForcesData.vb.</summary>
+''' <remarks>
+''' Slots of DOTCtrlData, filled 1 to 29 in Optimization_Mod.31.vb (slot 0 unused). Evidence: the
+''' first four reals checked >= 0 are the four ParamIsReal tolerance slots 5-8 in order; the counts
+''' checked > 0 are the ParamIsInteger iteration slots 1-4 (1 "Maximum Iterations", 3 "Maximum
+''' Sub-Problem Iterations") and the integer counts 13, 14; BetaInitial = 1 is the Beta goal seek
+''' method (slot 26, stored from CMB_GoalSeekingMethod), BetaDivisor the beta, -1 automatic (27);
+''' PrintLevel the print level 0-7 (18), ScaledDerivatives the gradient method (20),
+''' ScaledDesignVariables the design variable scaled value (21), GoalWght the goal weighting (24),
+''' MaxIterSeqConvg the slot Initialize sets to 1, its compared default (25).
+''' </remarks>
 Public Enum DOTindex
-    GoalTolerance
-    GoalWeight
-    GoalObjTermination
-    DerCorrTermination
-    MaxIterations
-    MaxFuncCalls
-    MaxSubIterations
-    MaxSubIterDivisor
-    MaxAllowFeasSubIter
-    UnattnProgresTerm
-    BetaInitial
-    BetaDivisor
-    GoalWght
-    PrintLevel
-    MaxIterSeqConvg
-    ScaledDesignVariables
-    ScaledDerivatives
+    GoalTolerance = 5
+    GoalWeight = 6
+    GoalObjTermination = 7
+    DerCorrTermination = 8
+    MaxIterations = 1
+    MaxFuncCalls = 2
+    MaxSubIterations = 3
+    MaxSubIterDivisor = 4
+    MaxAllowFeasSubIter = 13
+    UnattnProgresTerm = 14
+    BetaInitial = 26
+    BetaDivisor = 27
+    GoalWght = 24
+    PrintLevel = 18
+    MaxIterSeqConvg = 25
+    ScaledDesignVariables = 21
+    ScaledDerivatives = 20
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
@@ -1380,17 +1395,21 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
 Public Enum CompTypeEnum
-    compJctMerge
-    compMeter
-    compPump
-    comptypeCOMPRESSOR
-    comptypeVALVE_BV
-    comptypeVALVE_GV
-    comptypeVALVE_NV
-    comptypeVALVE_CV
-    comptypeVALVE_PRV
-    comptypeHEATEX
-    comptypeRESERVOIR
+    ' JctType codes and NumberOfComponentTypes indices (JunctionTypeEnum): the pumps (listed as
+    ' "Compressors/Fans"), the heat exchangers, the tanks; the five valve kinds GraphData_Form.19.vb
+    ' sums and lists together are the five valve junction types (which name is which is not shown).
+    compPump = 17
+    comptypeCOMPRESSOR = 17
+    comptypeVALVE_BV = 8
+    comptypeVALVE_GV = 10
+    comptypeVALVE_NV = 27
+    comptypeVALVE_CV = 9
+    comptypeVALVE_PRV = 21
+    comptypeHEATEX = 15
+    comptypeRESERVOIR = 2
+    ' Guessed: no junction type here; past MaxJctType (29), so they match none.
+    compJctMerge = 30
+    compMeter = 31
     CompTypeValve = 8 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (JValve / JHeatExch follow)
     CompTypeHeatExchanger = 15
 End Enum
