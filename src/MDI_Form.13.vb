@@ -430,7 +430,7 @@ Partial Friend Class MDI_Form
 		'Clear data structures
 		ClearModelObjects()
 
-		ClearOutputWindows(False)
+		ClearOutputWindows(False, False, False, False, False)
 
 		'delete .ptp file of the current project path. (if project is locked)
 		Try
@@ -504,7 +504,7 @@ Partial Friend Class MDI_Form
 
 		' Workspace initialization
 		ClearModelObjects()
-		ClearOutputWindows(False)
+		ClearOutputWindows(False, False, False, False, False)
 
 		Try
 			Dim deleteFile = ProjectPathNameLocked(ProjectPathName) 'path name of file to be deleted
@@ -623,6 +623,10 @@ Partial Friend Class MDI_Form
 
 	Friend Sub MNU_FilePrintSetup()
 		Dim PrintSetupForm As New Print_Form
+		' Print_Form edits the page setup of the diagram and print document handed in, as
+		' AFTDiagram.PrintShowDialog hands them in: here the workspace's.
+		PrintSetupForm.Diagram = FORMWorkspace.DiagramWS
+		Printer_Mod.PrinterDoc = New Drawing.Printing.PrintDocument
 		PrintSetupForm.ShowDialog()
 	End Sub
 

@@ -94,7 +94,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const NumUnitFamilies As Integer = 45 ' unit families 0 (Length) to 44 (Sound Power Level)
 
     ' First used in ComponentData.11.vb.
-    Friend Const UnitTypesLastItem As Integer = 44
+    Friend Const UnitTypesLastItem As Integer = 44 ' the last unit family: PreferredUnits(44) (ComponentData.17.vb:156), NumUnitFamilies - 1
 
     ' First used in Workspace_Mod.10.vb.
     Friend Const AllwaysSearchByIndex As Integer = 0
@@ -139,8 +139,10 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const valveOpening As Integer = 15
 
     ' First used in CurveFit_Form.23.vb.
-    Friend Const Pressure_EnthalpyProperty As Integer = 0
-    Friend Const Pressure_DensityProperty As Integer = 1
+    ' The fluid property of the table columns, as fluidPropertyTypeEnum (CurveFit_Form.23.vb:214).
+    Friend Const Pressure_EnthalpyProperty As Integer = fluidPropertyTypeEnum.Pressure_EnthalpyProperty
+    Friend Const Pressure_DensityProperty As Integer = fluidPropertyTypeEnum.Pressure_DensityProperty
+    ' Guessed from here on: only tab labels; which property each names is not shown.
     Friend Const Temperature_EnthalpyProperty As Integer = 2
     Friend Const Temperature_DensityProperty As Integer = 3
     Friend Const Temperature_Quality_EnthalpyProperty As Integer = 4
@@ -154,7 +156,7 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in DatabaseObject.vb.
     Friend Const UseModifyOnFirstCopy As Integer = 0
-    Friend Const NumJctTypes As Integer = 1
+    Friend Const NumJctTypes As Integer = JunctionTypeEnum.MaxJctType ' the loops run over junction types 1 to it
     Friend Const JctTypeListStartVal As Integer = 2
 
     ' First used in DeadEnd.vb.
@@ -173,7 +175,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const NotDone As Integer = 0
 
     ' First used in Fluid_Mod.vb.
-    Friend Const variabilityModeCodeChempakMixParent As Integer = 0
+    Friend Const variabilityModeCodeChempakMixParent As Integer = 3 ' "mixture (fluid type=3)", Fluid_Mod.vb:510
 
     ' First used in GSCGoal.vb.
     Friend Const PIPE_OBJECT As Integer = 0
@@ -215,16 +217,19 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const ComponentTypeBallValve As Integer = 11
 
     ' First used in JunctionCommon.17.vb.
-    Friend Const jtBranch As Integer = 0
-    Friend Const jtTank As Integer = 1
-    Friend Const jtPresKnown As Integer = 2
-    Friend Const jtWye As Integer = 3
+    ' JctType codes (JunctionTypeEnum), by the data each case reads: JBranch, JTank, JPresKnown,
+    ' JTeeWye.
+    Friend Const jtBranch As Integer = JunctionTypeEnum.BRANCH
+    Friend Const jtTank As Integer = JunctionTypeEnum.TANK
+    Friend Const jtPresKnown As Integer = JunctionTypeEnum.PRESSURE_KNOWN
+    Friend Const jtWye As Integer = JunctionTypeEnum.TEE_AND_WYE
     Friend Const wyCrane As Integer = 4
     Friend Const modError As Integer = 5
 
     ' First used in Junction_Mod.4.vb.
-    Friend Const cWye As Integer = 0
-    Friend Const cBranch As Integer = 1
+    ' JctType codes of the "complex" junctions that hold up to three pipes (JunctionTypeEnum).
+    Friend Const cWye As Integer = JunctionTypeEnum.TEE_AND_WYE
+    Friend Const cBranch As Integer = JunctionTypeEnum.BRANCH
 
     ' First used in HeatExchanger_Form.3.vb.
     Friend Const modFrictionValue As Integer = 0
@@ -334,33 +339,35 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const MODEL_STATUS_SOLVER_CLOSED As Integer = 13
 
     ' First used in GraphData_Form.31.vb.
-    Friend Const JCT_Nonex As Integer = 0
-    Friend Const JCT_Continuity As Integer = 1
-    Friend Const JCT_Gate As Integer = 2
-    Friend Const JCT_Demand As Integer = 3
-    Friend Const JCT_Reservoir As Integer = 4
-    Friend Const JCT_Tank3 As Integer = 5
-    Friend Const JCT_Tank1 As Integer = 6
-    Friend Const JCT_Idealconv As Integer = 7
-    Friend Const JCT_Heatex As Integer = 8
-    Friend Const JCT_Source As Integer = 9
-    Friend Const JCT_JetPump As Integer = 10
-    Friend Const JCT_JoinBranch As Integer = 11
-    Friend Const JCT_ForkBranch As Integer = 12
-    Friend Const JCT_InlinePump As Integer = 13
-    Friend Const JCT_Measurement As Integer = 14
-    Friend Const JCT_RangePoint As Integer = 15
-    Friend Const JCT_RangeLine As Integer = 16
-    Friend Const JCT_RangeBox As Integer = 17
-    Friend Const JCT_Valve1D As Integer = 18
-    Friend Const JCT_ThreePortValve As Integer = 19
-    Friend Const JCT_Valve2D As Integer = 20
-    Friend Const JCT_MOV As Integer = 21
-    Friend Const JCT_FCV As Integer = 22
-    Friend Const JCT_PRV_PM As Integer = 23
-    Friend Const JCT_FourPortValve As Integer = 24
-    Friend Const JCT_ThreeWayValve As Integer = 25
-    Friend Const JCT_CrossSection As Integer = 26
+    ' JctType codes: the three that name a junction type here take its number (JunctionTypeEnum);
+    ' the others name none, so they are numbered past MaxJctType (29) and match no junction.
+    Friend Const JCT_Heatex As Integer = JunctionTypeEnum.HEAT_EXCH
+    Friend Const JCT_JetPump As Integer = JunctionTypeEnum.JET_PUMP
+    Friend Const JCT_ThreeWayValve As Integer = JunctionTypeEnum.THREE_WAY_VALVE
+    Friend Const JCT_Nonex As Integer = 30
+    Friend Const JCT_Continuity As Integer = 31
+    Friend Const JCT_Gate As Integer = 32
+    Friend Const JCT_Demand As Integer = 33
+    Friend Const JCT_Reservoir As Integer = 34
+    Friend Const JCT_Tank3 As Integer = 35
+    Friend Const JCT_Tank1 As Integer = 36
+    Friend Const JCT_Idealconv As Integer = 37
+    Friend Const JCT_Source As Integer = 38
+    Friend Const JCT_JoinBranch As Integer = 39
+    Friend Const JCT_ForkBranch As Integer = 40
+    Friend Const JCT_InlinePump As Integer = 41
+    Friend Const JCT_Measurement As Integer = 42
+    Friend Const JCT_RangePoint As Integer = 43
+    Friend Const JCT_RangeLine As Integer = 44
+    Friend Const JCT_RangeBox As Integer = 45
+    Friend Const JCT_Valve1D As Integer = 46
+    Friend Const JCT_ThreePortValve As Integer = 47
+    Friend Const JCT_Valve2D As Integer = 48
+    Friend Const JCT_MOV As Integer = 49
+    Friend Const JCT_FCV As Integer = 50
+    Friend Const JCT_PRV_PM As Integer = 51
+    Friend Const JCT_FourPortValve As Integer = 52
+    Friend Const JCT_CrossSection As Integer = 53
 
     ' First used in Optimization_Mod.vb.
     Friend Const CNLSPError As Integer = 0
@@ -372,7 +379,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const NumberOfUnitFamilies As Integer = 45 ' unit families 0 (Length) to 44 (Sound Power Level)
 
     ' First used in UndefinedObjects_UC.vb.
-    Friend Const MaxPropsPerItem As Integer = 0
+    Friend Const MaxPropsPerItem As Integer = 100 ' the largest property-check list an item keeps (Pump.9.vb:124)
 
     ' First used in Valve_Form.11.vb.
     Friend Const VLT_HB_REDUCEDPORT As Integer = 0
@@ -605,7 +612,9 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in Scenario.6.vb.
     Friend Const NumValidationTabs As Integer = 0
-    Friend Const fltLibraryCP_Multi As Integer = 1
+    ' Fluid.FluidType 2 and 3 are the Chempak fluids (Fluid.vb:1265, AS_Fluid_GasUC.5.vb:53), 3 the
+    ' mixture (Fluid_Mod.vb:510); the code tests the two only together.
+    Friend Const fltLibraryCP_Multi As Integer = 3
     Friend Const fltLibraryCP_Fixed As Integer = 2
     Friend Const Groundtk As Integer = 3
 

@@ -1,0 +1,132 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Pipe edits from the menus and the pipe's own window, on a small model built through the API
+''' (issue 25). Tests begin behind the licence check (ProgramStart).
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class PipeEditTests
+
+    ''' <summary>A new model: two assigned-pressure junctions joined by pipe 1, drawn with the API.</summary>
+    Friend Shared Sub BuildOnePipeModel()
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Api.AFTAPICreateNewModel()
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 500, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddPipe(1, 1, 2), [Is].Empty)
+    End Sub
+
+    <TearDown>
+    Public Sub NewModel()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
+    ''' <summary>Answers the pipe window: sets its length and units and presses OK.</summary>
+    Friend Shared Function SetLengthAndOK(ByVal F As Form, ByVal Length As String, ByVal Units As String) As Boolean
+        Dim P = TryCast(F, Pipe_Form)
+        If P Is Nothing Then Return False
+        Assert.That(P.CMB_Length.Items.Count, [Is].GreaterThan(0), "length units listed")
+        P.CMB_Length.RENVEVIAListSetSelectedItem(Units, False)
+        P.TXT_Length.Text = Length
+        P.BTN_OK.PerformClick()
+        Return True
+    End Function
+
+    ' Issue 25 (2): a pipe's length edited in its window (opened as a double-click opens it) is kept.
+    <Test>
+    Public Sub PipeLengthEditedInItsWindowIsKept()
+        BuildOnePipeModel()
+        Dim Log = RunWithDialogs(Sub() FORMWorkspace.LIN_Pipe_DblClick(1, 0, 1), Function(F) SetLengthAndOK(F, "250", "meters"))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(PipeObj(1).LengthUnits, [Is].EqualTo("meters"))
+        Assert.That(PipeObj(1).LengthTotal, [Is].EqualTo(250).Within(0.001))
+    End Sub
+
+    ' Issue 25 (1): a new pipe's record (empty name) reads back field for field.
+    <Test>
+    Public Sub PipeRecordReadsBackWithEmptyName()
+        BuildOnePipeModel()
+        With PipeObj(1)
+            .LengthUnits = "feet"
+            .ElevationUnits = "meters"
+            .AddLengthSegment(100, 0)
+        End With
+        Dim Record As String = PipeObj(1).BuildData()
+        Dim Copy As New Pipe_Cls
+        Assert.That(RunWithDialogs(Sub() Copy.ParseData(Record, appNumbers.appNumberCurrent, 0)).Messages, [Is].Empty)
+        Assert.That(Copy.Name, [Is].Empty)
+        Assert.That({Copy.Number, Copy.LengthUnits, Copy.ElevationUnits, Copy.LengthTotal}, [Is].EqualTo({1, "feet", "meters", 100}))
+        Assert.That(Copy.BuildData().Split(","c).Length, [Is].EqualTo(Record.Split(","c).Length))
+    End Sub
+
+    ' Issue 25 (2): Edit > Global Pipe Edit applies a length set in the template pipe's window to
+    ' the pipes chosen, and leaves the others.
+    <Test>
+    Public Sub GlobalPipeEditAppliesLengthToChosenPipes()
+        BuildOnePipeModel()
+        Assert.That(New AFTAPI.AFTAPIService().AFTAPIAddPipeByCoords(2, 100, 400, 500, 400), [Is].Empty)
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Edit_GlobalPipeEdit.PerformClick(),
+            Function(F)
+                If SetLengthAndOK(F, "75", "feet") Then Return True
+                Dim G = TryCast(F, GlobalEdit_Pipe_Form)
+                If G Is Nothing Then Return False
+                For i = 0 To G.LST_Pipes.RENVEVIAList.Count - 1
+                    G.LST_Pipes.SetItemChecked(i, G.LST_Pipes.RENVEVIAList(i).Value = 2)
+                Next
+                G.OPT_PipeTypes_New.Checked = True
+                AnswerNested(Sub() G.BTN_OpenSpecWindow.PerformClick())
+                With G.GRD_SpecificPipeChanges
+                    For r = 0 To .Rows - 1
+                        If .RowData(r) = 7 Then .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                    Next
+                End With
+                G.BTN_ApplyChanges.PerformClick()
+                G.BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(PipeObj(PipeIndexFromTag(2)).LengthTotal, [Is].EqualTo(75).Within(0.001))
+        Assert.That(PipeObj(PipeIndexFromTag(2)).LengthUnits, [Is].EqualTo("feet"))
+        Assert.That(PipeObj(PipeIndexFromTag(1)).NumLengthSegments, [Is].EqualTo(0))
+    End Sub
+
+    ''' <summary>The model's objects as numbers and what the workspace diagram holds.</summary>
+    Private Shared Function ModelState() As String
+        Dim Doc = FORMWorkspace.DiagramWS.Document
+        Return String.Join(";", Enumerable.Range(1, MaxJctIndex).Select(Function(i) "J" & JctObj(i).Number & If(Doc.Contains(JctObj(i).GoJunction), "", "?"))) & "|" &
+               String.Join(";", Enumerable.Range(1, MaxPipeIndex).Select(Function(i) "P" & PipeObj(i).Number & If(Doc.Contains(PipeObj(i).GoPipe), "", "?"))) & "|" &
+               Doc.Cast(Of Northwoods.Go.GoObject).Count(Function(o) o IsNot WorkspacePrePasteObject)
+    End Function
+
+    ' Issue 25 (6): Edit > Paste of a copied pipe and its junctions, then Undo, then Redo, each
+    ' leaves the model as it was before that step, with no message.
+    <Test>
+    Public Sub PasteThenUndoThenRedo()
+        BuildOnePipeModel()
+        Dim Before As String = ModelState()
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Edit_SelectAll.PerformClick()
+                                     FORMMDI.tb_Edit_Copy.PerformClick()
+                                     FORMMDI.tb_Edit_Paste.PerformClick()
+                                     ' The pasted copy stands over the original: it is dragged clear and its Paste button clicked.
+                                     Dim Ghost = WorkspacePrePasteObject
+                                     Ghost.Top += 300
+                                     Ghost.OfType(Of Northwoods.Go.GoButton).First(Function(B) B.Text.Trim = "Paste").OnSingleClick(Nothing, FORMWorkspace.DiagramWS)
+                                 End Sub)
+        Dim Pasted As String = ModelState()
+        Assert.That(Log.Messages, [Is].Empty, "paste")
+        Assert.That({MaxJctIndex, MaxPipeIndex}, [Is].EqualTo({4, 2}))
+        Log = RunWithDialogs(Sub() FORMMDI.tb_Workspace_Undo.PerformClick())
+        Assert.That(Log.Messages, [Is].Empty, "undo")
+        Assert.That(ModelState(), [Is].EqualTo(Before))
+        Log = RunWithDialogs(Sub() FORMMDI.tb_Workspace_Redo.PerformClick())
+        Assert.That(Log.Messages, [Is].Empty, "redo")
+        Assert.That(ModelState(), [Is].EqualTo(Pasted))
+    End Sub
+
+End Class
