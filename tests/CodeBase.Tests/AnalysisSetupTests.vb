@@ -32,6 +32,7 @@ Public Class AnalysisSetupTests
             Assert.That(ComponentData.SolutionData.MaxIterations, [Is].EqualTo(Old + 123))
         Finally
             ComponentData.SolutionData.MaxIterations = Old
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
         End Try
     End Sub
 
@@ -41,6 +42,41 @@ Public Class AnalysisSetupTests
         Dim Old As Integer = ComponentData.SolutionData.MaxIterations
         SetMaxIterations(Old + 456, "BTN_Cancel")
         Assert.That(ComponentData.SolutionData.MaxIterations, [Is].EqualTo(Old))
+    End Sub
+
+    ' The Parametric Settings button opens the window at its Parametric Study section: a new
+    ' study's independent and dependent variables show in its tree, and on OK the model holds them.
+    <Test>
+    Public Sub ParametricVariablesShowInTreeAndReachModelOnOK()
+        StartBehindLicenceCheck()
+        Dim Children As New List(Of Integer)
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.TB_ParaOpenSettings.PerformClick(),
+                Function(F As Form)
+                    If TypeOf F Is General_Textbox_Form Then
+                        CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                        Return True
+                    End If
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    Dim UC As AS_ParametricStudyUC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_ParametricStudyUC)().First()
+                    AnswerNested(Sub() UC.BTN_NewStudy.PerformClick())
+                    UC.TSB_NewIndependent.PerformClick()
+                    UC.TSB_NewDependent.PerformClick()
+                    For Each Root As DevExpress.XtraTreeList.Nodes.TreeListNode In UC.TREE_Variables.Nodes
+                        Children.Add(Root.Nodes.Count)
+                    Next
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Children, [Is].EqualTo({1, 1}))
+            Dim Study = SolutionUtilitiesData.ParametricStudyManager.SelectedStudy
+            Assert.That(Study.Independents.Count, [Is].EqualTo(1))
+            Assert.That(Study.Dependents.Count, [Is].EqualTo(1))
+        Finally
+            SolutionUtilitiesData.ParametricStudyManager = New CodeBase.Parametric.Manager
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        End Try
     End Sub
 
 End Class
