@@ -75,32 +75,41 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in HeatExchanger.5.vb.</summary>
     Public Enum CurveFitEnum
-        Polynomial1
-        Tabular1
+        Polynomial1 = 1 ' the heat exchanger's curve fit: 1 polynomial, 2 table (HeatExchanger.3.vb:55-67)
+        Tabular1 = 2
     End Enum
     ''' <summary>Used in CurveFit_Form.29.vb, Valve.9.vb.</summary>
     Public Enum CurveFitTypeEnum
-        CurveFitType_None
-        curvefitPolyUser
-        curvefitPolyFirstOrder
-        curvefitDatatable
-        CurveFitType_Polynomial
-        CurveFitType_Log
+        ' curvefittypeEnums codes: getCurveType gives the fluid polynomial (-3), the polynomial (1)
+        ' or the X-Y table (2) (CurveFit_Form.25.vb:577-589); a valve's log fit is -7, and its
+        ' "None" shows X-Y interpolated data (Valve.9.vb:243).
+        CurveFitType_None = 2
+        curvefitPolyUser = -3
+        curvefitPolyFirstOrder = 1
+        curvefitDatatable = 2
+        CurveFitType_Polynomial = 1
+        CurveFitType_Log = -7
     End Enum
     ''' <summary>Used in SOLVMOD2.4.vb.</summary>
     Public Enum DatabaseSource
-        AFT_Fluid_Library
-        Alliance_Fluid_Library
+        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard library, 2 Chempak): the
+        ' standard branch reads the project fluid's molecular weight; the other is the Chempak
+        ' test of SOLVMOD2.2.vb:474 ("Pipe = 0 And DatabaseSource = 2").
+        AFT_Fluid_Library = 1
+        Alliance_Fluid_Library = 2
     End Enum
     ''' <summary>Used in SOLVMOD2.14.vb, SOLVMOD2.2.vb.</summary>
     Public Enum DatabaseSourceEnum
-        AFT_SOLVER_Arrow
-        AFT_SOLVER_Data
-        AFT_SOLVER_Excel
-        DatabaseSourceProject
-        DatabaseSourceChempak
-        DatabaseSourceSteam
-        RefProp
+        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard, 2 and 3 Chempak, 4 steam, 6
+        ' REFPROP), by what each branch calls: Arrow the REFPROP composition routines, Data the
+        ' Chempak ones, Excel paired with Data for the concentrations as 3 is with 2.
+        AFT_SOLVER_Arrow = 6
+        AFT_SOLVER_Data = 2
+        AFT_SOLVER_Excel = 3
+        DatabaseSourceProject = 1
+        DatabaseSourceChempak = 2
+        DatabaseSourceSteam = 4
+        RefProp = 6
     End Enum
     ''' <summary>Used in DBCustom_Mod.vb.</summary>
     Public Enum dbInputDataType
@@ -131,7 +140,7 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Pipe_Cls.4.vb.</summary>
     Public Enum eJctType
-        jctPump
+        jctPump = 17 ' JctType: JunctionTypeEnum.PUMP
     End Enum
     ''' <summary>Used in Workspace_Mod.5.vb.</summary>
     Public Enum enumModelStatus
@@ -197,12 +206,15 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
     Public Enum FluidDatabaseEnum
-        RENVEVIA_DATABASE
-        CHEMPAK
-        SSL_CHEMPAK_DEFAULT
-        NIST_REFPROP
-        SSL_NIST_DEFAULT
-        CREST
+        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb; the fluid panel's lists, AS_Fluid_GasUC.5.vb:
+        ' 1 standard, 2 and 3 Chempak, 4 steam tables, 6 and 7 REFPROP). The code uses each pair
+        ' only together; the second of each is taken to be the higher number.
+        RENVEVIA_DATABASE = 1
+        CHEMPAK = 2
+        SSL_CHEMPAK_DEFAULT = 3
+        NIST_REFPROP = 6
+        SSL_NIST_DEFAULT = 7
+        CREST = 4 ' shown as "ASME Steam Tables" (FluidPropertiesData.vb:624)
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidGammaSourceEnum
@@ -210,18 +222,22 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidInterpolationTypeEnum
-        FilteredExhaustive
+        FilteredExhaustive = 2 ' the accuracy code shown as Standard: FluidAccuracyEnum.LowAccuracy (FluidPropertiesData.vb:695)
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidLibrarySourceEnum
-        StandardChempak
-        Chempak
-        REFPROP
-        MultiREFPROP
+        ' SystemData.DatabaseSource codes: 2 and 3 Chempak, 6 and 7 REFPROP (as FluidDatabaseEnum);
+        ' the code tests each pair only together.
+        StandardChempak = 2
+        Chempak = 3
+        REFPROP = 6
+        MultiREFPROP = 7
     End Enum
     ''' <summary>Used in Pipe_Cls.20.vb.</summary>
     Public Enum FluidLiquidDBEnum
-        FluidDBAirWater
+        ' Pipe.AmbientFluidDB: the same default ambient fluid (AIR, REFPROP ID 2810321184) is
+        ' written with 6 in Pipe_Cls.6.vb:943; 6 is REFPROP (RefProp.vb:1728).
+        FluidDBAirWater = 6
     End Enum
     ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
     Public Enum FluidPropertiesEnum
@@ -232,14 +248,18 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum FluidTypeEnum
-        Arrow
-        BayerLiquor
-        Steam
-        ChemPlant
-        StandardChempak
-        NISTREFPROP
-        MultiREFPROP
-        UserSpecified
+        ' Fluid.FluidType codes, the same numbers as the top-level FluidTypeEnum: the fluid panel
+        ' lists 0 user specified, 1 standard, 2 and 3 Chempak, 5 Bayer Liquor, 6 and 7 REFPROP
+        ' (AS_Fluid_GasUC.5.vb:20-135), 4 is steam (Fluid.vb:1269, Scenario.20.vb:64). The two
+        ' Chempak members are tested only together.
+        Arrow = 1
+        BayerLiquor = 5
+        Steam = 4
+        ChemPlant = 3
+        StandardChempak = 2
+        NISTREFPROP = 6
+        MultiREFPROP = 7
+        UserSpecified = 0
     End Enum
     ''' <summary>Used in FourQuadEntryInfo.vb.</summary>
     Public Enum FourQuadRatedConditionType
@@ -267,8 +287,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.13.vb.</summary>
     Public Enum HRCurveFitTypeEnum
-        POLYNOMIAL_FIT
-        CANON_DATAFILE
+        POLYNOMIAL_FIT = 1 ' HeatRateCurveFitType: 1 polynomial, 2 data (HeatExchanger.12.vb:487-492)
+        CANON_DATAFILE = 2
     End Enum
     ''' <summary>Used in Pipe_Cls.4.vb.</summary>
     Public Enum HTResGroupEnum
@@ -285,34 +305,59 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Workspace_Mod.3.vb.</summary>
     Public Enum JctEnumeration
-        junctionPump
-        junctionValve
-        junctionHeatExchanger
-        junctionTank
-        junctionRegulator
-        junctionCheckValve
+        ' JctType codes (JunctionTypeEnum) of the junctions a Kbase selection takes.
+        junctionPump = 17
+        junctionValve = 8
+        junctionHeatExchanger = 15
+        junctionTank = 2
+        junctionRegulator = 30 ' guessed: no regulator junction type here; past MaxJctType, matches none
+        junctionCheckValve = 10
     End Enum
     ''' <summary>Used in DBCreate_Cost_Form.6.vb, DesignAlertMgr_Cls.vb, ExcelExportManager.8.vb, SOLVMOD2.14.vb ….</summary>
     Public Enum jcttypeEnum
-        JctNone
-        JctTypeConventionalControlValve
-        JctTypeCentPump
-        FLOWJUNCTION
-        SEPARATOR
-        BRANCHJUNCTION
-        EXITJUNCTION
-        VALVETYPE
-        JctTankType
-        JctConnectionType
-        JctBoundedFlowType
-        JctBoundedPressureType
+        ' JctObj().JctType codes, JunctionTypeEnum's numbers, each chosen by the junction data its
+        ' branch reads (SolveMod.78.vb: JTank, JFlowKnown, JPresKnown, JValve, JControlValve,
+        ' JCheckValve, JHeatExch, JSpray, JPump, JReliefValve, JThreeWayValve; SOLVMOD2.14.vb: the
+        ' branch's FlowJct, the exit's JPresKnown and the flow junction's JTank temperature, the
+        ' separator's JSeparator; Scenario.vb:515 JValve; the summaries' counts,
+        ' DesignAlertMgr_Form.4.vb:27-33).
+        JctNone = 0
+        JctTypeConventionalControlValve = 9
+        JctTypeCentPump = 17
+        FLOWJUNCTION = 2
+        SEPARATOR = 26
+        BRANCHJUNCTION = 1
+        EXITJUNCTION = 4
+        VALVETYPE = 8
+        JctTankType = 2
+        JctBoundedFlowType = 3
+        JctBoundedPressureType = 4
+        JctValve = 8
+        JctControlValve = 9
+        JctCheckValve = 10
+        JctHeatExchanger = 15
+        JctSpray = 16
+        JctPump = 17
+        JctReliefValve = 21
+        JctThreeWayValve = 27
+        PumpJctType = 17
+        HexJctType = 15
+        TankJctType = 2
+        jtypeValveRV = 27 ' the valve whose third pipe the reverse direction names (ExcelExportManager.8.vb:168)
+        ' The valve summary's five kinds, tested only together (DesignAlertMgr_Cls.vb:922): the five
+        ' valve junction types; which name is which is not shown.
+        ASOVJctType = 8
+        GSOVJctType = 9
+        RPRVJctType = 21
+        SCJctType = 10
+        SCRVJctType = 27
+        ' Guessed: junction kinds of no junction type here (their Case in SolveMod.78.vb is empty),
+        ' numbered past MaxJctType (29) so that they match no stored JctType.
+        JctConnectionType = 30
         JctManifold
         JctTwoPhase_OBSOLETE
         JctOutlet
         JctMFJ
-        JctValve
-        JctControlValve
-        JctCheckValve
         JctAccumulator
         JctJFTank
         JctFixedVentArea
@@ -320,27 +365,13 @@ Partial Module GlobalDeclarations
         JctTurbineTapZone
         JctRegulator
         JctOilAFE
-        JctHeatExchanger
-        JctSpray
-        JctPump
         JctCalc
         JctReference
         JctSource
         JctPCV
-        JctReliefValve
-        JctThreeWayValve
         JctIgnore
         JctFanDrum
         JctFlowSplit
-        PumpJctType
-        ASOVJctType
-        GSOVJctType
-        RPRVJctType
-        SCJctType
-        SCRVJctType
-        HexJctType
-        TankJctType
-        jtypeValveRV
     End Enum
     ''' <summary>Used in Branch_Form.6.vb.</summary>
     Public Enum junctionEventTabsEnum
@@ -366,8 +397,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.13.vb, TeeWye_Form.4.vb.</summary>
     Public Enum JunctionType
-        Heat_Exchanger
-        jctTeeWye
+        Heat_Exchanger = 15 ' JctType: JunctionTypeEnum.HEAT_EXCH (its pipes 1 and 2 are the hot and cold legs)
+        jctTeeWye = 7 ' the type the tee/wye form initialises (TeeWye_Form.4.vb:414): TEE_AND_WYE
     End Enum
     ''' <summary>Used in Valve_Form.20.vb.</summary>
     Public Enum JunctLossTypeEnum
@@ -421,8 +452,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Optimization_Mod.3.vb.</summary>
     Public Enum objJunctionType
-        jctFlowControlPump
-        jctFlowControlValve
+        jctFlowControlPump = 17 ' JctType codes by the data read (Optimization_Mod.3.vb:300): JPump, JControlValve
+        jctFlowControlValve = 9
     End Enum
     ''' <summary>Used in SOLVMOD2.14.vb.</summary>
     Public Enum OpenLegTypeEnum
@@ -654,13 +685,16 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.12.vb.</summary>
     Public Enum TypeOfJctEnum
-        ePump
-        eControlValve
-        eNormalJct
-        eElevationChange
-        eSpray
-        eTank
-        ePressureControl
+        ' JctType codes (JunctionTypeEnum), by the data each branch of SOLVMOD2.12.vb reads: JPump,
+        ' JControlValve, JSpray; the normal junction's own FlowJct is the branch's; the tank and the
+        ' pressure-setting junction end a leg whose flow summation cannot fix.
+        ePump = 17
+        eControlValve = 9
+        eNormalJct = 1
+        eElevationChange = 30 ' guessed: no junction type here; past MaxJctType, matches none
+        eSpray = 16
+        eTank = 2
+        ePressureControl = 4
     End Enum
     ''' <summary>Used in Pump_Form.16.vb.</summary>
     Public Enum types
@@ -718,6 +752,6 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Scenario.19.vb.</summary>
     Public Enum vproperty
-        sngVariableProperty
+        sngVariableProperty = 1 ' SystemData.VariableProperties 1, fluidVariablePropertiesVariable
     End Enum
 End Module

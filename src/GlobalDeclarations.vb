@@ -2681,8 +2681,8 @@ Friend Module GlobalDeclarations
         Control = 57
         ValveCurveCdA = 58
         FLOWSECTION = 59
-        EXITJUNCTION = 60
-        FLOWJUNCTION = 61
+        EXITJUNCTION = PRESSURE_KNOWN ' reads JPresKnown (SOLVMOD2.14.vb:496), as GlobalDeclarations.jcttypeEnum
+        FLOWJUNCTION = TANK ' reads JTank (SOLVMOD2.14.vb:498), as GlobalDeclarations.jcttypeEnum
         [Exit] = 62
         NoJunc = 63
         jHose = 64
@@ -3838,9 +3838,9 @@ Friend Module GlobalDeclarations
         chempakUnavailable = 0
         chempakLoaded = 1
         chempakNotNeeded = 2
-        ' Names the code uses for which no stored value is known: numbered after the last
-        ' member, so they match no value stored or compared elsewhere.
-        ChempakStatusUnkown = 3
+        ' The status a failed Chempak licence leaves (CheckChempakAvailability sets 0), which the
+        ' load warning it names tests for (Scenario.6.vb:109; SolveMod.52.vb:65 tests 0).
+        ChempakStatusUnkown = 0
     End Enum
 
     Friend Enum copylevelCopyMeFromDataLevel
@@ -4144,14 +4144,18 @@ Friend Module GlobalDeclarations
         fluidPropertyPowerLawK = 10
         fluidPropertyPowerLawN = 11
         fluidPropertyMax = 11
+        ' SystemData.VariableProperties, read under this name in ComponentData.14.vb:118: the codes of
+        ' fluidVariablePropertiesEnum.
+        ConstantProps = 0
+        VariableProps = 1
+        HeatXferSinglePhase = 2
+        HeatXferMultiPhase = 3
+        ' The enthalpy and density table columns (ColPropertyObjIndex = ePropID.EnthalpyTable,
+        ' DensityTable, CurveFit_Form.28.vb:241-262), read through CurveFitConstant.
+        Pressure_EnthalpyProperty = fluidPropertyEnthalpy
+        Pressure_DensityProperty = fluidPropertyDensityTable
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
-        ConstantProps = 12
-        VariableProps = 13
-        HeatXferSinglePhase = 14
-        HeatXferMultiPhase = 15
-        Pressure_EnthalpyProperty = 16
-        Pressure_DensityProperty = 17
         fluidPropertyRank = 18
         fluidPropertyMagneticPolarization = 19
         fluidPropertyElectricPolarization = 20

@@ -413,24 +413,30 @@ End Enum
 
 ''' <summary>Used in CurveFit_Form.28.vb.</summary>
 Public Enum ePropID
-    Temperature
-    SolidRatio
-    Density
-    Viscosity
-    SpecificHeat
-    ThermalConductivity
-    VaporPressure
-    BulkModulus
-    EnthalpyTable
-    DensityTable
-    Temperature_SolidRatio
-    RigidityModulus
-    YieldStress
-    PowerLawFluid
-    PowerLawK
-    PowerLawN
-    HerschelBulkley_Temperature
-    PowerLaw_Temperature
+    ' Fluid.IndependentVariableType codes (variablepropertyCode), by the columns each case lists
+    ' against Fluid.InterpolatedColumn: 0 temperature and 1 solids (Newtonian), 2 solids with
+    ' rigidity and yield stress, 3 power-law K and n, 5 K, n and yield stress, 4 the remaining
+    ' temperature-based rigidity and yield stress.
+    Temperature = 0
+    SolidRatio = 1
+    Temperature_SolidRatio = 2
+    PowerLawFluid = 3
+    HerschelBulkley_Temperature = 4
+    PowerLaw_Temperature = 5
+    ' Fluid property indices (fluidPropertyTypeEnum), which the columns pass to the fluid's
+    ' curve fits (CurveFitConstant, PropertyUnits).
+    Density = 0
+    Viscosity = 1
+    SpecificHeat = 2
+    ThermalConductivity = 3
+    VaporPressure = 4
+    BulkModulus = 5
+    RigidityModulus = 6
+    YieldStress = 7
+    EnthalpyTable = 8
+    DensityTable = 9
+    PowerLawK = 10
+    PowerLawN = 11
 End Enum
 
 ''' <summary>Used in DesignRequirementMgr.vb.</summary>
@@ -441,18 +447,23 @@ End Enum
 
 ''' <summary>Used in Directed_Graph.vb, SOLVMOD2.10.vb, SOLVMOD2.28.vb and 2 more.</summary>
 Public Enum PipeEndEnum
-    PipeEndK = 2 ' = CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2)
+    ' A pipe's two ends, as CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2): JctIndexAtPipeEnd
+    ' reads 1 as the upstream and 2 as the downstream end (Pipe_Cls.2.vb:223), the end outputs are
+    ' indexed 1 (inlet) and 2 (outlet), and a junction's PipeIndex(1) and (2) are its inlet and
+    ' outlet pipes (SOLVMOD2.10.vb:207-215).
+    PipeEndK = 2
     PipeEndJ = 1
-    UpstreamEnd
-    DownstreamEnd
-    pipeEndTmin
-    pipeEndTout
-    pipeEndPmin
-    pipeEndPout
-    FromNode
-    ToNode
-    PipeInput
-    PipeOutput
+    UpstreamEnd = 1
+    DownstreamEnd = 2
+    FromNode = 1
+    ToNode = 2
+    PipeInput = 1
+    PipeOutput = 2
+    ' Guessed: MaxMinPipePress ranges (SOLVMOD2.28.vb:229-233); which range each means is not shown.
+    pipeEndTmin = 4
+    pipeEndTout = 5
+    pipeEndPmin = 6
+    pipeEndPout = 7
 End Enum
 
 ''' <summary>Used in HeatExchanger.11.vb, Pump.21.vb.</summary>
@@ -1347,18 +1358,20 @@ End Enum
 
 ''' <summary>Used in Fluid_Mod.vb.</summary>
 Public Enum FluidProperty
-    CPFluidDens
-    SolidDensity
-    CPFluidVisc
-    CPFluidSpecHeat
-    CPFluidThermCond
-    SaturationPressure
-    BulkModulus
-    RigidityCoef
-    YieldStress
-    CPFluidEnth
-    SlurryKConst
-    SlurryNConst
+    ' Fluid property indices, fluidPropertyTypeEnum's numbers: GetFluidPropertyText, which tests
+    ' these, is called with fluidPropertyTypeEnum values (DBManage_Fluid_Form.vb:948-965).
+    CPFluidDens = 0
+    CPFluidVisc = 1
+    CPFluidSpecHeat = 2
+    CPFluidThermCond = 3
+    SaturationPressure = 4
+    BulkModulus = 5
+    RigidityCoef = 6
+    YieldStress = 7
+    CPFluidEnth = 8
+    SlurryKConst = 10
+    SlurryNConst = 11
+    SolidDensity = 12 ' guessed: no fluid property index; past fluidPropertyMax (11), matches none
 End Enum
 
 ''' <summary>Used in SolveMod.45.vb.</summary>
@@ -1390,17 +1403,21 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
 Public Enum CompTypeEnum
-    compJctMerge
-    compMeter
-    compPump
-    comptypeCOMPRESSOR
-    comptypeVALVE_BV
-    comptypeVALVE_GV
-    comptypeVALVE_NV
-    comptypeVALVE_CV
-    comptypeVALVE_PRV
-    comptypeHEATEX
-    comptypeRESERVOIR
+    ' JctType codes and NumberOfComponentTypes indices (JunctionTypeEnum): the pumps (listed as
+    ' "Compressors/Fans"), the heat exchangers, the tanks; the five valve kinds GraphData_Form.19.vb
+    ' sums and lists together are the five valve junction types (which name is which is not shown).
+    compPump = 17
+    comptypeCOMPRESSOR = 17
+    comptypeVALVE_BV = 8
+    comptypeVALVE_GV = 10
+    comptypeVALVE_NV = 27
+    comptypeVALVE_CV = 9
+    comptypeVALVE_PRV = 21
+    comptypeHEATEX = 15
+    comptypeRESERVOIR = 2
+    ' Guessed: no junction type here; past MaxJctType (29), so they match none.
+    compJctMerge = 30
+    compMeter = 31
     CompTypeValve = 8 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (JValve / JHeatExch follow)
     CompTypeHeatExchanger = 15
 End Enum
@@ -1418,28 +1435,34 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_Module.2.vb, Workspace_Layers_Module.4.vb.</summary>
 Public Enum LayerObjectTypeEnum
-    LayerObjectTypeJunction
-    LayerObjectTypePipe
-    LayerObjectTypeAnnotation
-    Pipe
-    Junction
-    Annotation
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186),
+    ' 4 annotation (AnnotationMgr_Form.vb:202-210).
+    LayerObjectTypeJunction = 1
+    LayerObjectTypePipe = 2
+    LayerObjectTypeAnnotation = 4
+    Pipe = 2
+    Junction = 1
+    Annotation = 4
 End Enum
 
 ''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.11.vb, Insulation.vb and 4 more.</summary>
 Public Enum CurveFitTypeEnum
-    fitPolynomial
-    PointPairs
-    cfEquation
-    cfXY
-    iPolynomial5
-    RawData
-    TypeNoCurveFit
-    TypeXY
-    HighPolynomial12th
-    CurveFit_Table
-    CurveFitTypePolynomial
-    CurveFitTypeTable
+    ' Curve-fit codes as the objects store them (curvefittypeEnums): 1 polynomial and 2 X-Y data for
+    ' pumps (SolveMod.77.vb:126-132, Pump.10.vb:278), heat exchangers (HeatExchanger.3.vb:55-67)
+    ' and insulation (InsulationMaterialThermal.vb:320-382); a fluid's polynomial is -3
+    ' (SOLVMOD2.15.vb:851 tests -3 where SOLVMOD2.16.vb:21 tests HighPolynomial12th), its table 2.
+    fitPolynomial = 1
+    PointPairs = 2
+    cfEquation = 1
+    cfXY = 2
+    iPolynomial5 = 1
+    RawData = 2
+    TypeNoCurveFit = 1 ' shows the fit's constants (Pump.17.vb:119)
+    TypeXY = 2
+    HighPolynomial12th = -3
+    CurveFit_Table = 2
+    CurveFitTypePolynomial = 1
+    CurveFitTypeTable = 2
 End Enum
 
 ''' <summary>Used in CommonFiles.vb, Fluid_Mod.vb, MDI_Form.11.vb and 3 more.</summary>
@@ -1499,28 +1522,34 @@ End Enum
 
 ''' <summary>Used in EPANetFile.3.vb, Pump.6.vb, Solver3.vb.</summary>
 Public Enum PumpTypes
-    CurveTypeSetting
-    Centrifugal
-    PDPump
-    DefaultPump
-    FixedFlow
-    FixedFlowRate
-    FixedHead
-    FixedPressureRise
-    FixedPRRatio
-    typePump
-    typeCompressor
+    ' The pump's PumpType codes (SolveMod.46.vb:448-461): 0 the curve pump, 1 fixed volume flow, 2
+    ' fixed mass flow, 3 fixed head, 4 fixed pressure rise, 5 the unitless ratio, 6 the
+    ' displacement pump whose flow is volume times density.
+    CurveTypeSetting = 0
+    Centrifugal = 0
+    PDPump = 6
+    DefaultPump = 0
+    FixedFlow = 1
+    FixedFlowRate = 2
+    FixedHead = 3
+    FixedPressureRise = 4
+    FixedPRRatio = 5
+    ' Guessed: no code shows these codes (the numbers they had).
+    typePump = 9
+    typeCompressor = 10
 End Enum
 
 ''' <summary>Used in Pump.6.vb.</summary>
 Public Enum PumpControlTypes
-    ControlFlowVolume
-    ControlFlowMass
-    ControlDischargeEGL
-    ControlDischargePressureStagnation
-    ControlSuctionEGL
-    ControlSuctionPressureStagnation
-    ControlSpeed
+    ' The pump's ControlType, PumpCtrlTypeEnum's codes; no control (0) is the speed the pump runs at
+    ' (Pump.8.vb:56: type 0 with control 0 takes a speed).
+    ControlFlowVolume = 1
+    ControlFlowMass = 2
+    ControlDischargeEGL = 3
+    ControlDischargePressureStagnation = 4
+    ControlSuctionEGL = 5
+    ControlSuctionPressureStagnation = 6
+    ControlSpeed = 0
 End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb, SolveMod.86.vb.</summary>
@@ -2271,16 +2300,20 @@ End Enum
 
 ''' <summary>Used in Scenario.10.vb.</summary>
 Public Enum PropertiesType
-    sysprop
-    settings
-    output
-    transientctrl
-    OptCtrl
-    DBConnection
-    VRControl
-    GSCControl
-    CostSettings
-    ExcelExportApply
+    ' The section numbers each reader passes to SendDataToReadMod: BuildSettings 0,
+    ' BuildOutputDataAndJctDeltas 1, BuildSysProps_Arrow 2, BuildOptCtrl 4,
+    ' BuildTransientControlData 5, BuildDBConnects -1, BuildVRControl -2, BuildGSCCtrl -3,
+    ' BuildCostSettings -4, the Excel export items -5 (Scenario.22.vb:450).
+    sysprop = 2
+    settings = 0
+    output = 1
+    transientctrl = 5
+    OptCtrl = 4
+    DBConnection = -1
+    VRControl = -2
+    GSCControl = -3
+    CostSettings = -4
+    ExcelExportApply = -5
 End Enum
 
 ''' <summary>Used in PrimaryWindowTools.4.vb.</summary>
@@ -2393,11 +2426,14 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
 Public Enum enumProgramFluid
-    APP_FLUID_USER
-    APP_FLUID_AFT
-    APP_FLUID_STEAM
-    APP_FLUID_REFPROP
-    APP_FLUID_CHEMLIB
+    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard, 2 and 3 Chempak, 4 steam, 6
+    ' REFPROP), by the routines each branch of SOLVMOD2.26.vb calls; CHEMLIB is paired with AFT
+    ' for the Chempak concentrations as 3 is with 2.
+    APP_FLUID_USER = 1
+    APP_FLUID_AFT = 2
+    APP_FLUID_STEAM = 4
+    APP_FLUID_REFPROP = 6
+    APP_FLUID_CHEMLIB = 3
 End Enum
 
 ''' <summary>Used in Output_Mod.7.vb, SolveMod.48.vb.</summary>
@@ -2676,17 +2712,21 @@ End Enum
 
 ''' <summary>Used in AFTAPIService.vb, Pipe_Cls.15.vb, RefProp.vb and 2 more.</summary>
 Public Enum FluidTypeEnum
-    RefPropFluid_SINGLE
-    RefpropFluid_MIXTURE
-    Mixture_1
-    User
-    Alias_Renamed
-    FluidTypeCHEMPAK_UserSupplied
-    FluidTypeCHEMPAK_Standard
-    FluidTypeNbsRefprop
-    FluidTypeNistRefprop
-    FluidTypeBayerLiquor
-    FluidTypeChempak
+    ' Fluid.FluidType codes, as GlobalDeclarations.FluidTypeEnum: 0 user specified, 1 standard, 2
+    ' and 3 Chempak (3 the mixture, Fluid_Mod.vb:510), 4 steam, 5 Bayer Liquor, 6 and 7 REFPROP
+    ' single and mixture (AS_Fluid_GasUC.5.vb lists; Fluid.vb:1265-1281 "2 To 3", "6 To 7
+    ' 'Refrigerant or Mix Refrigerant"). The code tests the two Chempak members only together.
+    RefPropFluid_SINGLE = 6
+    RefpropFluid_MIXTURE = 7
+    Mixture_1 = 7 ' tested with RefpropFluid_MIXTURE for the same REFPROP mixture (RefProp.vb:1661)
+    User = 0
+    Alias_Renamed = 0 ' a pipe's fluid type 0 with a name shows as an alias (Pipe_Cls.11.vb:257)
+    FluidTypeCHEMPAK_UserSupplied = 3
+    FluidTypeCHEMPAK_Standard = 2
+    FluidTypeNbsRefprop = 6
+    FluidTypeNistRefprop = 7
+    FluidTypeBayerLiquor = 5
+    FluidTypeChempak = 2
 End Enum
 
 ''' <summary>Used in Pump.10.vb.</summary>
@@ -2780,11 +2820,14 @@ End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb, Pipe_Form.4.vb, Pump_Form.20.vb and 1 more.</summary>
 Public Enum VariablePropertiesEnum
-    PropertiesConstant
-    PropertiesFunctionPT
-    PropertiesFunctionH
-    CONSTANT_PROPERTIES
-    PropertiesVariable
+    ' SystemData.VariableProperties, the codes of fluidVariablePropertiesEnum: 0 constant
+    ' (Pipe_Cls.23.vb:144), 1 variable, where the density comes from the upstream pipe
+    ' (Pipe_Cls.23.vb:160, Pump.23.vb:526), 2 and 3 heat transfer with one or several fluids.
+    PropertiesConstant = 0
+    PropertiesFunctionPT = 1 ' tested with FunctionH for "variable fluid properties"; which is 1 is not shown
+    PropertiesFunctionH = 2
+    CONSTANT_PROPERTIES = 0
+    PropertiesVariable = 1
 End Enum
 
 ''' <summary>Used in ComponentData.18.vb, HeatExchanger.11.vb, HeatExchanger.2.vb and 16 more.</summary>
@@ -2883,11 +2926,14 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.35.vb.</summary>
 Public Enum DatabaseSources
-    projectDatabase
-    UDF
-    internalDatabase
-    otsgDatabase
-    COOLprop
+    ' SystemData.DatabaseSource codes by what each branch does: project and COOLprop set the
+    ' Chempak concentrations (2 and 3), UDF the REFPROP STP conditions (6); the internal library
+    ' (1) and the steam tables (4) use every pure fluid, the sources SOLVMOD2.8.vb:56-62 checks.
+    projectDatabase = 2
+    UDF = 6
+    internalDatabase = 1
+    otsgDatabase = 4
+    COOLprop = 3
 End Enum
 
 ''' <summary>Used in AFTGraphFunctions.3.vb.</summary>
@@ -2898,27 +2944,32 @@ End Enum
 
 ''' <summary>Used in ControlValve_Form.3.vb, JoinManager.vb, Optimization_Mod.9.vb and 5 more.</summary>
 Public Enum specialConditionEnum
-    noflowAFT
-    ClosedPipe
-    ClosedJunction
-    DisconnectedJunction
-    Normal
-    Closed
-    Open_Renamed
-    specialConditionNone
-    specialConditionFailedClosed
-    specialConditionFailedOpen
-    specialConditionLinestart
-    specialConditionFailingPressureBoundary
-    specialConditionIgnoreRelief
-    ConditionNone
-    ConditionClosed
-    ConditionOpen
-    GSA
-    PMP_Off
-    SpecialConditionXTSPRV
-    SPECIALCOND_OPEN
-    SPECIALCOND_CLOSED
+    ' Pipe and junction SpecialCondition (and SpecialConditionSolver) codes, SpecCondEnum's: 0 none,
+    ' 1 closed, 2 open (the model data text "None"/"Closed"/"Open", Pipe_Cls.15.vb:90-96; the
+    ' pump's "Off With No Flow"/"Off With Flow Through", Pump.17.vb:45-55; the closed symbol,
+    ' Optimization_Mod.9.vb:136-251; SolveMod.78.vb: solver condition 1 is a closed period).
+    Normal = 0
+    Closed = 1
+    Open_Renamed = 2
+    ConditionNone = 0
+    ConditionClosed = 1
+    ConditionOpen = 2
+    ClosedPipe = 1
+    ClosedJunction = 1
+    SPECIALCOND_OPEN = 2
+    SPECIALCOND_CLOSED = 1
+    ' Guessed: no code shows these codes (the numbers they had).
+    noflowAFT = 0
+    DisconnectedJunction = 3
+    specialConditionNone = 7
+    specialConditionFailedClosed = 8
+    specialConditionFailedOpen = 9
+    specialConditionLinestart = 10
+    specialConditionFailingPressureBoundary = 11
+    specialConditionIgnoreRelief = 12
+    GSA = 16
+    PMP_Off = 17
+    SpecialConditionXTSPRV = 18
 End Enum
 
 ''' <summary>Used in Bend_Form.2.vb, GeneralComponent_Form_PART6.vb, Optimization_Mod.5.vb and 1 more.</summary>
@@ -3217,8 +3268,8 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum PumpCurveFitTypeEnum
-    Coefficients
-    XYData
+    Coefficients = 1 ' pump curve fits: 1 polynomial, 2 X-Y data (SolveMod.77.vb:126-132)
+    XYData = 2
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -3261,8 +3312,9 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
 Public Enum ObjectLayerLibrary
-    LayOBJ_Pipe
-    LayOBJ_Junction
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186).
+    LayOBJ_Pipe = 2
+    LayOBJ_Junction = 1
 End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
@@ -3470,11 +3522,13 @@ End Enum
 
 ''' <summary>Used in PrimaryWindowTools.vb.</summary>
 Public Enum WindowNameEnum
-    Workspace
-    Input
-    Output
-    PlotTab
-    Visual
+    ' The primary windows as PrimaryWindowEnum and the layout lines number them (FileIO_Mod.6.vb:405-418:
+    ' 1 WS, 2 MD, 3 OP, 4 GR, 5 VR).
+    Workspace = 1
+    Input = 2
+    Output = 3
+    PlotTab = 4
+    Visual = 5
 End Enum
 
 ''' <summary>Used in Venturi_Form.6.vb.</summary>
@@ -3523,8 +3577,10 @@ End Enum
 
 ''' <summary>Used in Units_Mod.7.vb.</summary>
 Public Enum UnitCurrentStatusEnum
-    UnitCurrentlyAvailable
-    UnitNotLoaded
+    ' The unit data's own statuses (Units_Mod.14.vb unitstatusEnum): the unit tables add every
+    ' listed unit as unitstatusActive, and a unit not used in the model is an inactive one.
+    UnitCurrentlyAvailable = unitstatusEnum.unitstatusActive
+    UnitNotLoaded = unitstatusEnum.unitstatusInactive
 End Enum
 
 ''' <summary>Used in SolveMod.27.vb.</summary>
@@ -3682,8 +3738,9 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.5.vb, AnalysisSetup_Form.9.vb, DBCustom_Mod.4.vb and 11 more.</summary>
 Public Enum FluidType
-    bayerSolutionOrMEC
-    AFTFluid
+    bayerSolutionOrMEC = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.5.vb:115)
+    AFTFluid = 1 ' a new Fluid's type (Fluid.vb:1518), which DBManage_Fluid_Form.vb:94 takes on
+    ' Guessed from here on: no code shows which fluid types these are.
     LatestREFPROP
     REFPROP
     SingleFluid
@@ -4270,22 +4327,24 @@ End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum Databases
-    DynamicGasMixing
-    [Default]
+    ' SystemData.DatabaseSource codes that mix gases with the concentration balance, tested as a
+    ' pair like "(2 Or 3) And ConcentrationBalance" (SolveMod.11.vb:124).
+    DynamicGasMixing = 2
+    [Default] = 3
 End Enum
 
 ''' <summary>Used in Fluid_Mod.vb, Insulation.vb.</summary>
 Public Enum DatabaseEnum
     InsulationIndex
     InsulSectionIndex
-    DatabaseChempak
-    DatabaseREFPROP
+    DatabaseChempak = 2 ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 2 Chempak, 6 REFPROP)
+    DatabaseREFPROP = 6
 End Enum
 
 ''' <summary>Used in DBCustom_Mod.3.vb, SolveMod_InitialGuess.vb.</summary>
 Public Enum DBSourceEnum
-    RefProp
-    PPDS
+    RefProp = 6 ' SystemData.DatabaseSource: 6 REFPROP (SOLVMOD2.5.vb), as the composition call shows
+    PPDS = 1 ' guessed: no code shows which source this is
     edUserEditableDatabase
 End Enum
 
@@ -4360,18 +4419,23 @@ End Enum
 
 ''' <summary>Used in AFTGraphFunctions.2.vb, Optimization_Mod.18.vb, Pump.17.vb and 2 more.</summary>
 Public Enum controlTypeEnum
-    IfAbove
-    IfBelow
-    Always
-    ctCONTROL_SPEED
-    ctCONTROL_DISCHARGE_HEAD
-    ctCONTROL_FLOW
-    ctNONE
-    ctCONTROL_MASS_FLOW
-    ctCONTROL_DISCHARGE_PRESS
-    ctCONTROL_SUCTION_PRESS
+    ' The pump's ControlIfExceeded, PumpExceedCtrlEnum's codes (0 always, 1 above, 2 below).
+    IfAbove = 1
+    IfBelow = 2
+    Always = 0
+    ' The pump's ControlType, PumpCtrlTypeEnum's codes (0 none, 1 volume flow, 2 mass flow,
+    ' 3 discharge head, 4 discharge pressure, 6 suction pressure); the control for volume flow
+    ' (SOLVMOD2.10.vb:545) is 1.
+    ctNONE = 0
+    ctCONTROL_FLOW = 1
+    ctCONTROL_MASS_FLOW = 2
+    ctCONTROL_DISCHARGE_HEAD = 3
+    ctCONTROL_DISCHARGE_PRESS = 4
+    ctCONTROL_SUCTION_PRESS = 6
+    FlowControl = 1
+    ' Guessed from here on: no code shows these codes (numbered past PumpCtrlTypeEnum's 7).
+    ctCONTROL_SPEED = 8
     TYPE_CURVE_PAIR
-    FlowControl
     CentrifugalFlowControl
     ControlCurve
     PressureRatio
@@ -4382,28 +4446,33 @@ End Enum
 
 ''' <summary>Used in Output_Mod.2.vb, SOLVMOD2.2.vb, SOLVMOD2.28.vb and 4 more.</summary>
 Public Enum DataBaseSourceEnum
-    dbsourceARROW
-    dbSourceAFT
-    DBSourceASME97
-    DBSourceCSLREFPROP
-    EngineeringEquationSolver
-    ChempakLibrary
-    RefpropLibrary
-    ASME
-    DatabaseSourceChempak
-    DatabaseSourceFlo
-    RefProp
-    FromREFPROP
-    FromNIST
-    Custom_DataTables_XLSX
-    Custom_DataTables
-    CHEMPACK
-    NISTRefProp
-    datasourceProject
-    datasourceSIM
-    datasourceXML
-    Chempak
-    RawDataSet
+    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard library, 2 and 3 Chempak, 4
+    ' steam tables, 6 and 7 REFPROP), each member by what its branch calls or shows.
+    dbsourceARROW = 1
+    dbSourceAFT = 2
+    DBSourceASME97 = 4
+    DBSourceCSLREFPROP = 6
+    EngineeringEquationSolver = 1 ' shown as the "Standard" library with its state model
+    ChempakLibrary = 2
+    RefpropLibrary = 6
+    ASME = 4
+    DatabaseSourceChempak = 2
+    DatabaseSourceFlo = 3 ' paired with Chempak for the concentrations, as 3 is with 2
+    RefProp = 6
+    FromREFPROP = 6
+    FromNIST = 7 ' the other REFPROP code (SOLVMOD2.5.vb:63); which of the two is 7 is not shown
+    ' The two branches of SOLVMOD2.vb that call Z_Fluid, which serves 1 and 4; both do the same,
+    ' so which is 1 is not shown.
+    Custom_DataTables_XLSX = 1
+    Custom_DataTables = 4
+    CHEMPACK = 2
+    NISTRefProp = 6
+    ' Guessed: no code shows which sources these are (numbered past the real codes).
+    datasourceProject = 17
+    datasourceSIM = 18
+    datasourceXML = 19
+    Chempak = 2
+    RawDataSet = 21 ' guessed: no code writes this Pipe.AmbientFluidDB value
 End Enum
 
 ''' <summary>Used in HeatExchanger_Form.3.vb, Pipe_Cls.2.vb, SizingSummary_Form.5.vb.</summary>
@@ -4560,7 +4629,9 @@ End Enum
 
 ''' <summary>Used in Scenario.15.vb.</summary>
 Public Enum eObjType
-    pType
+    ' A pipe is object type 2, as GetObjTag, FindParentArrayIndex (objtypesEnum.objtypePipe) and
+    ' the scenario routines' literal 2 for pipes take it.
+    pType = 2
 End Enum
 
 ''' <summary>Used in AFTGraphFunctions.vb.</summary>
@@ -4633,8 +4704,10 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.27.vb.</summary>
 Public Enum UnitsMassMoleFractionsEnum
-    langMoleFraction
-    langMassFraction
+    ' ConcentrationBasisEnum's 1 mass, 2 mole: mole input is switched with MixType 2, which
+    ' multiplies by the molecular weights as langMoleFraction does (SOLVMOD2.27.vb:65-101).
+    langMoleFraction = 2
+    langMassFraction = 1
 End Enum
 
 ''' <summary>Used in Output_Mod.3.vb.</summary>
@@ -4652,9 +4725,10 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.7.vb.</summary>
 Public Enum SystemGasPropertyAccessEnum
-    stm
-    refprop
-    chempak
+    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 2 Chempak, 4 steam, 6 REFPROP).
+    stm = 4
+    refprop = 6
+    chempak = 2
 End Enum
 
 ''' <summary>Used in SolveMod.35.vb.</summary>
@@ -5413,7 +5487,7 @@ End Enum
 
 ''' <summary>Used in ComponentData.13.VB, ComponentData.14.vb, Pump_Form.18.vb.</summary>
 Public Enum VariableProperties
-    tpgVariablePropertyDensity
+    tpgVariablePropertyDensity = 1 ' SystemData.VariableProperties 1: density from the upstream pipe (Pump_Form.20.vb:157)
 End Enum
 
 ''' <summary>Used in ReliefValve.12.vb.</summary>
@@ -5711,8 +5785,8 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
 Public Enum MixtureFractionUnits
-    MixtureMassFraction
-    MixtureMoleFraction
+    MixtureMassFraction = 1 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
+    MixtureMoleFraction = 2
 End Enum
 
 ''' <summary>Used in EPANetFile.3.vb.</summary>
@@ -5942,8 +6016,10 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.30.vb.</summary>
 Public Enum CurveFitTypeCP
-    POLY
-    BRANDING
+    ' Fluid.SpecificHeatCurveFitType codes (curvefittypeEnums): -3 the fluid polynomial, 2 the raw
+    ' data interpolation that Fluid.vb:1673 also reads from RawDataSet.
+    POLY = -3
+    BRANDING = 2
 End Enum
 
 ''' <summary>Used in FileIO_Mod.21.vb.</summary>
@@ -6161,8 +6237,11 @@ Public Enum demotypeEnum
     Demo1 = 1 ' DemoType 0 = not a demo (AutoSave.vb, FileIO_Mod.17.vb)
     noDemo = 0
     demoNone = 0
-    arrowDemoType
-    arrowAcedDemoType
+    ' Save As refreshes the caption and recent files for these two (Dialog_Mod.6.vb); CheckDemoFileSave
+    ' refuses DemoType 1, 3 and 4 before that, so the two that reach it are 0 (the full program,
+    ' Version.vb) and 2 (Demo Option 2, which saves: SolveMod.5.vb, SOLVMOD2.3.vb).
+    arrowDemoType = 0
+    arrowAcedDemoType = 2
     DemoType_None = 0
 End Enum
 
@@ -6206,7 +6285,7 @@ End Enum
 
 ''' <summary>Used in MDI_Form.14.vb.</summary>
 Public Enum varPrpsEnum
-    ONE_VAR_ENABLED
+    ONE_VAR_ENABLED = 1 ' SystemData.VariableProperties 1 and up vary the properties (fluidVariablePropertiesEnum)
 End Enum
 
 ''' <summary>Used in Graphics.8.vb.</summary>
@@ -6540,13 +6619,14 @@ End Enum
 
 ''' <summary>Used in Solver3.vb.</summary>
 Public Enum VariableTypes
-    VarPropType
-    ConstantPropType
+    ' SystemData.VariableProperties codes (fluidVariablePropertiesEnum): 1 variable, 0 constant.
+    VarPropType = 1
+    ConstantPropType = 0
 End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
 Public Enum VariablePropertyOption
-    VariableDensity
+    VariableDensity = 1 ' SystemData.VariableProperties 1: density from the upstream pipe (Pump_Form.20.vb:157)
 End Enum
 
 ''' <summary>Used in SolveMod.8.vb.</summary>
@@ -6656,7 +6736,7 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.6.vb.</summary>
 Public Enum SystemDatabaseSource
-    ChemPak
+    ChemPak = 2 ' SystemData.DatabaseSource: 2 Chempak (SOLVMOD2.5.vb)
 End Enum
 
 ''' <summary>Used in SolveMod.66.vb.</summary>
@@ -6861,7 +6941,9 @@ End Enum
 
 ''' <summary>Used in ComponentData.11.vb.</summary>
 Public Enum PresetFluidTypeEnum
-    fluidCustom
+    ' Fluid.FluidType of the "None" fluid a model starts with: the model file reader sets the same
+    ' placeholder with type 1, the standard library's (Scenario.20.vb:68).
+    fluidCustom = 1
 End Enum
 
 ''' <summary>Used in SOLVMOD2.18.vb.</summary>
@@ -7119,12 +7201,12 @@ End Enum
 
 ''' <summary>Used in RefProp.vb.</summary>
 Public Enum FractionUnits
-    Mole_Mole_3
+    Mole_Mole_3 = 2 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
 End Enum
 
 ''' <summary>Used in ComponentData.11.vb, RefProp.vb.</summary>
 Public Enum FractionType
-    Percent
+    Percent = 2 ' a new model's FractionUnitsType: "2 = mole based (default)" (FluidPropertiesData.vb:679-681)
 End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
@@ -7134,8 +7216,10 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.3.vb, RefProp.vb.</summary>
 Public Enum FluidDatabaseSource
-    REFPROP_SOURCE_8
-    REFPROP_SOURCE_10
+    ' SystemData.DatabaseSource and Pipe.AmbientFluidDB: 6 and 7 are REFPROP (SOLVMOD2.5.vb:63);
+    ' the ambient air is written with 6 (Pipe_Cls.6.vb:943). That 10 is 7 is not shown.
+    REFPROP_SOURCE_8 = 6
+    REFPROP_SOURCE_10 = 7
 End Enum
 
 ''' <summary>Used in DesignNotebook.vb.</summary>
@@ -7145,7 +7229,7 @@ End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
 Public Enum FluidCanteraObjectIdx
-    BayerLiquor
+    BayerLiquor = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.5.vb:115)
 End Enum
 
 ''' <summary>Used in SOLVE.Mod.vb.</summary>
@@ -7313,7 +7397,7 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.4.vb.</summary>
 Public Enum ConstantDensityEnum
-    CONSTANT_DENSITY
+    CONSTANT_DENSITY = -1 ' SystemData.ConstantDensity is True, -1, for constant density (ExcelExportManager.7.vb:33, MDI_Form.14.vb:457)
 End Enum
 
 ''' <summary>Used in Junction_Mod.13.vb.</summary>
@@ -7379,7 +7463,7 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.4.vb.</summary>
 Public Enum ChempakPhaseEnum
-    LIQUID
+    LIQUID = 0 ' SystemData.ChempakPhase is tested against phaseEnum.phaseSaturatedLiquid (0) for a liquid (Fluid_Mod.vb:315)
 End Enum
 
 ''' <summary>Used in SolveMod.61.vb.</summary>
@@ -7438,7 +7522,7 @@ End Enum
 
 ''' <summary>Used in Chempak.7.vb.</summary>
 Public Enum AFT_Fluid_Database
-    DBase_CP2015
+    DBase_CP2015 = 2 ' SystemData.DatabaseSource: 2 Chempak (SOLVMOD2.5.vb:345)
 End Enum
 
 ''' <summary>Used in SOLVMOD2.35.vb.</summary>

@@ -1,0 +1,133 @@
+''' <summary>
+''' The codes the solver reads are the ones the model, the fluid panel and the model file write
+''' (issue 24): fluid library source and fluid type, junction types, pipe ends, a new model's
+''' defaults. Tests begin behind the licence check (ProgramStart).
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class EnumNumbersTests
+
+    <TearDown>
+    Public Sub NewModelAfter()
+        IgnoreTPLimits = False
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        FORMMDI.MNU_FileNew()
+    End Sub
+
+    ''' <summary>
+    ''' A new model drawn through the program's API: assigned pressure 1, a junction of the given
+    ''' type 2 and assigned pressure 3, joined by pipes 1 (1 to 2) and 2 (2 to 3), connected as the
+    ''' Run command connects them. Returns the middle junction's index.
+    ''' </summary>
+    Private Shared Function BuildTwoPipeModel(ByVal MiddleType As JunctionTypeEnum) As Integer
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(MiddleType, 2, 300, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 500, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddPipe(1, 1, 2), [Is].Empty)
+        Assert.That(Api.AFTAPIAddPipe(2, 2, 3), [Is].Empty)
+        AutoConnectAll(False)
+        Return JctTagRegister.GetObjIndexFromTag(2)
+    End Function
+
+    ''' <summary>One project fluid of the given library, as the fluid panel's transfer makes it.</summary>
+    Private Shared Sub SetProjectFluid(ByVal Library As FluidDatabase, ByVal Name As String)
+        With ComponentData.SystemData
+            .NumberOfProjectFluids = 1
+            ReDim .ProjectFluid(1)
+            .ProjectFluid(1) = New Fluid With {.FluidName = Name, .FluidType = Library}
+            .DatabaseSource = Library
+        End With
+    End Sub
+
+    ' A standard-library fluid as the fluid panel sets it (AS_Fluid_GasUC.2.vb: DatabaseSource and
+    ' FluidType from FluidDatabase.AFTStandard), its data set up by the program's own routine for
+    ' a fixed-Z air (SetupDemoFluidProps): the solver's compressibility is that Z and its specific
+    ' heat the fluid's polynomial, not the Chempak or default branches.
+    <Test>
+    Public Sub StandardLibraryFluidGivesItsOwnZAndSpecificHeat()
+        StartBehindLicenceCheck()
+        SetProjectFluid(FluidDatabase.AFTStandard, "Air")
+        ComponentData.SystemData.ProjectFluid(1).SpecificHeatCurveFitType = curvefittypeEnums.curvefittypePolynomialFluid
+        IgnoreTPLimits = True
+        NumberOfPureFluids = 1
+        DimArraysToNumFluids()
+        SetupDemoFluidProps()
+        Assert.That(Z_Fluid(1, 100.0, 530.0, 1.0), [Is].EqualTo(0.7).Within(0.000001))
+        Assert.That(CP_Arrow(1, 530.0, 100.0), [Is].EqualTo(0.23878 + 0.000015376 * 530.0).Within(0.000001))
+    End Sub
+
+    ' A scenario whose fluid the fluid panel set to Chempak is loaded only after the Chempak
+    ' licence check (Scenario.LoadScenario): with no Chempak licence here the load is refused
+    ' with its warning. A REFPROP fluid is not taken for a Chempak one.
+    <Test>
+    Public Sub ChempakFluidIsCheckedForItsLicenceOnLoad()
+        StartBehindLicenceCheck()
+        SetProjectFluid(FluidDatabase.RefProp, "Methane")
+        Assert.That(IsAChempakFluidUsed(ComponentData.SystemData), [Is].False)
+        Assert.That(IsARefpropFluidUsed(ComponentData.SystemData), [Is].True)
+        SetProjectFluid(FluidDatabase.Chempak, "Methane")
+        ComponentData.ScenarioMgr.UpdateCurrentScenario(True)
+        Dim Log = RunWithDialogs(Sub() ComponentData.ScenarioMgr.SetScenario(ComponentData.ScenarioMgr.CurrentPathName))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, Has.Some.Contains("uses the Chempak fluid library"))
+    End Sub
+
+    ' File > New (tb_File_new through Command_Click) starts a model with constant fluid
+    ' properties and with every unit family's preferred unit filled in (LoadUnitPrefDefaults).
+    <Test>
+    Public Sub NewModelStartsWithConstantPropertiesAndPreferredUnits()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(ComponentData.SystemData.VariableProperties, [Is].EqualTo(CInt(fluidVariablePropertiesEnum.fluidVariablePropertiesConstant)))
+        Assert.That(ComponentData.ParameterData.PreferredUnits(44), [Is].Not.Empty)
+    End Sub
+
+    ' A branch the workspace made (JunctionTypeEnum.BRANCH) has its losses read from the branch's
+    ' own data (AllZeroLossCoefficients, which the pipe join checks): a loss coefficient entered for
+    ' one of its pipes makes it lossy, and none makes it lossless.
+    <Test>
+    Public Sub BranchLossesAreReadFromTheBranch()
+        StartBehindLicenceCheck()
+        Dim BranchIndex As Integer = BuildTwoPipeModel(JunctionTypeEnum.BRANCH)
+        Dim Branch = JctObj(BranchIndex)
+        Assert.That(Branch.AllZeroLossCoefficients(True), [Is].True)
+        Branch.JBranch.K_In(1) = 0.5
+        Branch.JBranch.K_Out(1) = 0.5
+        Assert.That(Branch.AllZeroLossCoefficients(True), [Is].False)
+    End Sub
+
+    ' A pipe's ends: JctIndexAtPipeEnd gives the upstream junction for the upstream end and the
+    ' downstream one for the downstream end, so the force path within one pipe runs from its inlet
+    ' junction to its outlet junction (DirectedDiagram).
+    <Test>
+    Public Sub PipeEndsNameTheirOwnJunctions()
+        StartBehindLicenceCheck()
+        BuildTwoPipeModel(JunctionTypeEnum.BRANCH)
+        Dim Pipe = PipeObj(PipeIndexFromTag(1))
+        Assert.That(Pipe.JctIndexAtPipeEnd(PipeEndEnum.UpstreamEnd), [Is].EqualTo(JctTagRegister.GetObjIndexFromTag(1)))
+        Assert.That(Pipe.JctIndexAtPipeEnd(PipeEndEnum.DownstreamEnd), [Is].EqualTo(JctTagRegister.GetObjIndexFromTag(2)))
+        Dim Path = WorkspaceComparer.GetShortestPathFromSourcePipeToDestinationPipe_Forces(1, 0, 1, 10)
+        Assert.That(Path.Item1, [Is].EqualTo({1, 2}))
+    End Sub
+
+    ' The window layout (Write_INI_Layout / Read_INI_Layout) stores the primary windows as 1 to 5
+    ' (PrimaryWindowEnum); GetPrimaryForm gives the window each number names.
+    <Test>
+    Public Sub LayoutWindowNumbersNameTheirWindows()
+        StartBehindLicenceCheck()
+        Dim Expected As New Dictionary(Of PrimaryWindowEnum, Windows.Forms.Form) From {
+            {PrimaryWindowEnum.WORKSPACE_WINDOW, FORMWorkspace}, {PrimaryWindowEnum.MODEL_DATA_WINDOW, FORMInput},
+            {PrimaryWindowEnum.OUTPUT_WINDOW, FORMOutput}, {PrimaryWindowEnum.GRAPH_RESULTS_WINDOW, FormGraphTabber},
+            {PrimaryWindowEnum.VISUAL_REPORT_WINDOW, FORMVisual}}
+        For Each Window In Expected
+            Dim Found As Windows.Forms.Form = Nothing
+            GetPrimaryForm(Window.Key, Found)
+            Assert.That(Found, [Is].SameAs(Window.Value), Window.Key.ToString())
+        Next
+    End Sub
+
+End Class
