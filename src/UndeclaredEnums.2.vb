@@ -130,9 +130,12 @@ Friend Enum HeatTypeConstants
     Enthalpy = 1
 End Enum
 
-''' <summary>Kind of object a workspace layer row holds. Numbers: guess.</summary>
+''' <summary>
+''' Kind of object a workspace layer row holds: objtypesEnum's numbers, as the layer rows are
+''' written (Workspace_Layers_Module.vb:133, 221).
+''' </summary>
 Friend Enum LayerObjectTypeOptions
-    Pipe = 0
+    Pipe = 2
     Junction = 1
 End Enum
 

@@ -1427,12 +1427,14 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_Module.2.vb, Workspace_Layers_Module.4.vb.</summary>
 Public Enum LayerObjectTypeEnum
-    LayerObjectTypeJunction
-    LayerObjectTypePipe
-    LayerObjectTypeAnnotation
-    Pipe
-    Junction
-    Annotation
+    ' The layer rows hold objtypesEnum's numbers: 1 junction, 2 pipe, 4 annotation
+    ' (Workspace_Layers_Module.vb:133, 221, 301; AnnotationMgr_Form.vb:210 writes 4).
+    LayerObjectTypeJunction = 1
+    LayerObjectTypePipe = 2
+    LayerObjectTypeAnnotation = 4
+    Pipe = 2
+    Junction = 1
+    Annotation = 4
 End Enum
 
 ''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.11.vb, Insulation.vb and 4 more.</summary>
