@@ -129,4 +129,20 @@ Public Class PipeEditTests
         Assert.That(ModelState(), [Is].EqualTo(Pasted))
     End Sub
 
+    ' Issue 25 (6): Edit > Delete of a visible pipe (one whose number no junction has) deletes
+    ' it with no prompt about hidden objects.
+    <Test>
+    Public Sub VisiblePipeDeletedWithoutHiddenObjectsPrompt()
+        BuildOnePipeModel()
+        Assert.That(New AFTAPI.AFTAPIService().AFTAPIAddPipeByCoords(3, 100, 400, 500, 400), [Is].Empty)
+        Dim Pipe = PipeObj(PipeIndexFromTag(3)).GoPipe
+        ' The pipe is clicked: the diagram selects it and raises its click.
+        FORMWorkspace.DiagramWS.Selection.Select(Pipe)
+        FORMWorkspace.vw_ObjectSingleClicked(FORMWorkspace.DiagramWS, New Northwoods.Go.GoObjectEventArgs(Pipe, New Northwoods.Go.GoInputEventArgs()))
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Edit_Delete.PerformClick())
+        Assert.That(Log.Shown.OfType(Of General_RadioButtons_Form), [Is].Empty)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(MaxPipeIndex, [Is].EqualTo(1))
+    End Sub
+
 End Class
