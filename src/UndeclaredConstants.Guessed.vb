@@ -154,8 +154,11 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in DatabaseObject.vb.
     Friend Const UseModifyOnFirstCopy As Integer = 0
-    Friend Const NumJctTypes As Integer = 1
-    Friend Const JctTypeListStartVal As Integer = 2
+    ' The junction types that have a library section run 1 to 29 (NumberofJunctionTypes).
+    Friend Const NumJctTypes As Integer = NumberofJunctionTypes
+    ' A section list value above 200 is the component section of junction type value - 200
+    ' (DBManager_Form.5.vb:348, .7.vb:768).
+    Friend Const JctTypeListStartVal As Integer = 200
 
     ' First used in DeadEnd.vb.
     Friend Const NoSpecialConditionModel As Integer = 0
