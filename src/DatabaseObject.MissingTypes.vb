@@ -25,7 +25,10 @@ Partial Class DatabaseObject
     End Enum
     ''' <summary>Used in DBCustom_Mod.5.vb.</summary>
     Public Enum dbwriteprivilegeEnum
-        dbwriteprivilegeReadOnly
-        dbwriteprivilegeWrite
+        ' SetStaticDatabases writes these in the source-type field of the internal library (read
+        ' only) and the local user library (writable), which the library lists give
+        ' dbsourcetypeInternal (1) and dbsourcetypeLocalUser (2) (LoadAvailableEngDBs).
+        dbwriteprivilegeReadOnly = 1
+        dbwriteprivilegeWrite = 2
     End Enum
 End Class
