@@ -435,7 +435,7 @@ Public Class DesignNotebook
 		Me.NotebookLibraries(CInt(DatabaseType.Insulations)).Clear()
 		Me.NotebookLibraries(CInt(DatabaseType.Insulations)).Add(key:=0, value:=New Dictionary(Of String, List(Of String)))
 
-		For i = 1 To ComponentData.CustomInsulationObj.Length - 1
+		For i = 1 To ComponentData.NumCustomInsulations
 			If ComponentData.CustomInsulationObj(i) Is Nothing Then Continue For
 			iDBIndex = ComponentData.CustomInsulationObj(i).DBSourceNum
 

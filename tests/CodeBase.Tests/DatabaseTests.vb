@@ -106,14 +106,16 @@ Public Class DatabaseTests
     End Sub
 
     ' I3: Database > Database Manager opens over the main window with a library made with Create
-    ' New Library; it disconnects and connects that library, lists the items of a source library,
-    ' copies one into the new library as target, and Close keeps the connections.
+    ' New Library; it disconnects and connects that library, lists the junctions of a source
+    ' library, copies one into the new library as target, and Close keeps the connections.
     <Test>
     Public Sub DatabaseManagerConnectsNewLibraryAndCopiesAnItem()
         StartBehindLicenceCheck()
         Dim Target As String = Path.Combine(mFolder, "new library.dat")
         Dim Source As String = Path.Combine(mFolder, "source.dat")
-        File.WriteAllLines(Source, {"SOURCE LIBRARY", "", "[Fluid List]", "Number= 2", "Test Fluid,0,Test Fluid", "Other Fluid,0,Other Fluid"})
+        ' Two area change junctions, as Add Junction to Library writes them.
+        File.WriteAllLines(Source, {"SOURCE LIBRARY", "", "[Area Change List]", "Number= 2",
+                                    "Sudden,06110144,8,0,0,0,0,0,0,None,0,0,None", "Conical,06110144,8,0,0,1,30,0,0,None,0,0,None"})
         CreateNewLibrary(Target, "NEW TEST LIBRARY")
         Assert.That(Connected(), Has.Member("NEW TEST LIBRARY"))
 
@@ -151,10 +153,120 @@ Public Class DatabaseTests
         Assert.That(Manager.Owner, [Is].SameAs(FORMMDI))
         Assert.That(Disconnected, Has.No.Member("NEW TEST LIBRARY"))
         Assert.That(Reconnected, Has.Member("NEW TEST LIBRARY"))
-        Assert.That(SourceItems, [Is].EqualTo({"Test Fluid", "Other Fluid"}))
-        Assert.That(TargetItems, [Is].EqualTo({"Other Fluid"}))
-        Assert.That(File.ReadAllLines(Target), Has.Member("Other Fluid,0,Other Fluid").And.No.Member("Test Fluid,0,Test Fluid"))
+        Assert.That(SourceItems, [Is].EqualTo({"Sudden", "Conical"}))
+        Assert.That(TargetItems, [Is].EqualTo({"Conical"}))
+        Assert.That(File.ReadAllLines(Target), Has.Member("Conical,06110144,8,0,0,1,30,0,0,None,0,0,None").And.No.Member("Sudden,06110144,8,0,0,0,0,0,0,None,0,0,None"))
         Assert.That(Connected(), Has.Member("NEW TEST LIBRARY"))
+        FileNew()
+    End Sub
+
+    ' I2: a branch with an imposed flow, added to the local user library (Database > Add Junction
+    ' to Library), is offered again after Database > Reinitialize Libraries in another branch's
+    ' window, where picking it gives that branch the same flow.
+    <Test>
+    Public Sub JunctionAddedToLibraryIsUsedOnAnotherJunction()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = File.ReadAllText(UserData_FileName)
+        Try
+            FileNew()
+            Dim Api As New AFTAPI.AFTAPIService()
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 1, 100, 100), [Is].Empty)
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 400, 100), [Is].Empty)
+            With JctObj(1).JBranch
+                .BoundaryFlowType = 1 ' mass flow (Branch.vb:156)
+                .BoundaryFlow = 5
+                .BoundaryFlowUnits = "lbm/sec"
+            End With
+            SelectObjectGraphics(1)
+            Dim Libraries As List(Of String) = Nothing
+            Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_Database_AddComponent.PerformClick(),
+                Function(F)
+                    If Not TypeOf F Is DBAdd_Component_Form Then Return False
+                    Dim Add As DBAdd_Component_Form = CType(F, DBAdd_Component_Form)
+                    Libraries = Add.CMB_DataBase.RENVEVIAList.Select(Function(Item) Item.Name).ToList()
+                    Add.TXT_Name.Text = "Library Branch"
+                    Add.BTN_OK.PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Log.Messages, [Is].Empty)
+            Assert.That(Libraries, Has.Member("LOCAL USER LIBRARY"))
+            Assert.That(File.ReadAllLines(UserData_FileName), Has.Member("[Branch List]"))
+
+            FORMMDI.tb_Database_Reinitialize.PerformClick()
+            Dim Offered As List(Of String) = Nothing
+            Dim Cancel As Boolean
+            FORMWorkspace.WorkspaceJctIndex = 2
+            Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+                Function(F)
+                    If Not TypeOf F Is Branch_Form Then Return False
+                    Dim Form As Branch_Form = CType(F, Branch_Form)
+                    Offered = Form.CMB_CustomList.RENVEVIAList.Select(Function(Item) Item.Name).ToList()
+                    Form.CMB_CustomList.SelectedIndex = Offered.IndexOf("Library Branch")
+                    Form.BTN_OK.PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Log.Messages, [Is].Empty)
+            Assert.That(Offered, Has.Member("Library Branch"))
+            Assert.That(Cancel, [Is].False)
+            Assert.That(JctObj(2).JBranch.BoundaryFlow, [Is].EqualTo(5))
+            Assert.That(JctObj(2).JBranch.BoundaryFlowUnits, [Is].EqualTo("lbm/sec"))
+        Finally
+            File.WriteAllText(UserData_FileName, UserLibrary)
+            FileNew()
+        End Try
+    End Sub
+
+    ' The shipped pipe material library: the pipe window lists its steel with sizes and schedules
+    ' and takes the inside diameter from it; Tools > Design Notebook then opens on that model with
+    ' its list of the model's libraries.
+    <Test>
+    Public Sub PipeWindowTakesShippedMaterialAndDesignNotebookOpens()
+        StartBehindLicenceCheck()
+        FileNew()
+        Dim Api As New AFTAPI.AFTAPIService()
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 1, 100, 100), [Is].Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.DEAD_END, 2, 400, 100), [Is].Empty)
+        Assert.That(Api.AFTAPIAddPipe(1, 1, 2), [Is].Empty)
+        Dim Materials, Sizes, Types As List(Of String)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        Dim Log As DialogLog = RunWithDialogs(Sub() OpenSpecWindow(0, 0),
+            Function(F)
+                If Not TypeOf F Is Pipe_Form Then Return False
+                With CType(F, Pipe_Form)
+                    Materials = .CMB_Material.RENVEVIAList.Select(Function(Item) Item.Name).ToList()
+                    .CMB_Material.SelectedIndex = Materials.IndexOf("Steel")
+                    Sizes = .CMB_Size.RENVEVIAList.Select(Function(Item) Item.Name).ToList()
+                    .CMB_Size.SelectedIndex = Sizes.IndexOf("2 inch")
+                    Types = .CMB_Type.RENVEVIAList.Select(Function(Item) Item.Name).ToList()
+                    .CMB_Type.SelectedIndex = Types.IndexOf("Sch 40")
+                    .BTN_OK.PerformClick()
+                End With
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Materials, Has.Member("Steel"))
+        Assert.That(Sizes, [Is].EqualTo({"1 inch", "2 inch", "4 inch", "6 inch"}))
+        Assert.That(Types, [Is].EqualTo({"Sch 40", "Sch 80"}))
+        Assert.That(PipeObj(1).Material & " " & PipeObj(1).Size & " " & PipeObj(1).MaterialType, [Is].EqualTo("Steel 2 inch Sch 40"))
+        Assert.That(PipeObj(1).ID, [Is].EqualTo(2.067).Within(0.0001))
+        Assert.That(PipeObj(1).IDUnits, [Is].EqualTo("inches"))
+
+        Dim Headers As List(Of String) = Nothing
+        Log = RunWithDialogs(Sub() FORMMDI.tb_Tools_DesignNotebook.PerformClick(),
+            Function(F)
+                If Not TypeOf F Is DesignNotebook_Form Then Return False
+                Dim Notebook As DesignNotebook_Form = CType(F, DesignNotebook_Form)
+                Headers = Notebook.PNL_SectionUCSpace.Controls.OfType(Of DesignNotebook_Libraries_UC).First().TREE_UsedLibraries.Nodes.
+                    Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Select(Function(N) CStr(N.GetValue(0))).ToList()
+                Notebook.BTN_Close.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Headers, Has.Member("Pipe Material Libraries").And.Member("Custom Insulations"))
         FileNew()
     End Sub
 
