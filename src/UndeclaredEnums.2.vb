@@ -115,9 +115,12 @@ Friend Enum RemoteSensingLocationTypeConstants
     Outlet = 1
 End Enum
 
-''' <summary>Kind of object a scenario tag register holds. Numbers: guess.</summary>
+''' <summary>
+''' Kind of object a scenario tag register holds: TagRegistry compares 2 for pipes and 1 for
+''' junctions (as objtypesEnum).
+''' </summary>
 Friend Enum RegisterTypeEnum
-    Pipe = 0
+    Pipe = 2
     Junction = 1
 End Enum
 
@@ -127,9 +130,9 @@ Friend Enum HeatTypeConstants
     Enthalpy = 1
 End Enum
 
-''' <summary>Kind of object a workspace layer row holds. Numbers: guess.</summary>
+''' <summary>Kind of object a workspace layer row holds: objtypesEnum's 2 pipe, 1 junction (ScenarioManager.5.vb:138-186).</summary>
 Friend Enum LayerObjectTypeOptions
-    Pipe = 0
+    Pipe = 2
     Junction = 1
 End Enum
 
