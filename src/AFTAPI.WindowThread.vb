@@ -1,7 +1,8 @@
 ' The API service's operations work on the program's windows, so they run on the thread that opened
 ' the host (the windows' thread), as the framework's ServiceBehavior UseSynchronizationContext
 ' (on by default) makes them run. Mono's System.ServiceModel has no such dispatch and runs each
-' operation on the thread its request came in on; this behavior hands each one to that thread.
+' operation on the thread its request came in on; this behavior hands each one to that thread,
+' through a control made on it when the host is set up.
 Imports System.ServiceModel
 Imports System.ServiceModel.Channels
 Imports System.ServiceModel.Description
@@ -12,13 +13,17 @@ Partial Module AFTAPI
     Friend Class WindowThreadBehavior
         Implements IServiceBehavior
 
-        Private ReadOnly Context As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+        Private ReadOnly WindowThread As New Windows.Forms.Control
+
+        Public Sub New()
+            WindowThread.CreateControl()
+        End Sub
 
         Public Sub ApplyDispatchBehavior(Description As ServiceDescription, Host As ServiceHostBase) Implements IServiceBehavior.ApplyDispatchBehavior
             For Each Dispatcher As ChannelDispatcher In Host.ChannelDispatchers
                 For Each Endpoint As EndpointDispatcher In Dispatcher.Endpoints
                     For Each Operation As DispatchOperation In Endpoint.DispatchRuntime.Operations
-                        Operation.Invoker = New WindowThreadInvoker(Operation.Invoker, Context)
+                        Operation.Invoker = New WindowThreadInvoker(Operation.Invoker, WindowThread)
                     Next
                 Next
             Next
@@ -35,22 +40,22 @@ Partial Module AFTAPI
         Implements IOperationInvoker
 
         Private ReadOnly Inner As IOperationInvoker
-        Private ReadOnly Context As Threading.SynchronizationContext
+        Private ReadOnly WindowThread As Windows.Forms.Control
 
-        Public Sub New(Inner As IOperationInvoker, Context As Threading.SynchronizationContext)
+        Public Sub New(Inner As IOperationInvoker, WindowThread As Windows.Forms.Control)
             Me.Inner = Inner
-            Me.Context = Context
+            Me.WindowThread = WindowThread
         End Sub
 
         Public Function Invoke(Instance As Object, Inputs() As Object, ByRef Outputs() As Object) As Object Implements IOperationInvoker.Invoke
             Dim Result As Object = Nothing, Outs() As Object = Nothing, Fault As Exception = Nothing
-            Context.Send(Sub()
-                             Try
-                                 Result = Inner.Invoke(Instance, Inputs, Outs)
-                             Catch ex As Exception
-                                 Fault = ex
-                             End Try
-                         End Sub, Nothing)
+            WindowThread.Invoke(New Action(Sub()
+                                               Try
+                                                   Result = Inner.Invoke(Instance, Inputs, Outs)
+                                               Catch ex As Exception
+                                                   Fault = ex
+                                               End Try
+                                           End Sub))
             If Fault IsNot Nothing Then Throw Fault
             Outputs = Outs
             Return Result

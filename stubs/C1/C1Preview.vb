@@ -536,7 +536,8 @@ Namespace C1.Win.C1Preview
                 Sub()
                     Dim doc = _pane.Document
                     If doc Is Nothing Then Return
-                    Using dlg As New SaveFileDialog With {.Filter = "PDF (*.pdf)|*.pdf", .DefaultExt = "pdf"}
+                    ' The save window starts in the current folder.
+                    Using dlg As New SaveFileDialog With {.Filter = "PDF (*.pdf)|*.pdf", .DefaultExt = "pdf", .InitialDirectory = Environment.CurrentDirectory}
                         If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
                             ' The file name is chosen above, and no PDF viewer is opened after.
                             Dim pdf As New Global.C1.C1Preview.Export.PdfExporter With {.Document = doc, .ShowOptions = False, .Preview = False}

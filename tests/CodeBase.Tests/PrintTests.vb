@@ -48,7 +48,7 @@ Public Class PrintTests
                 Wait.Start()
                 Return True
             End Function)
-        If Log.Failure IsNot Nothing Then Throw Log.Failure
+        Assert.That(Log.Failure, [Is].Null, String.Join(vbLf, Log.Messages))
         Assert.That(Application.OpenForms.OfType(Of Print_Form).Count, [Is].EqualTo(0), "a print window left behind")
         Return PageCount
     End Function
