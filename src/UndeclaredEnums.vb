@@ -413,24 +413,30 @@ End Enum
 
 ''' <summary>Used in CurveFit_Form.28.vb.</summary>
 Public Enum ePropID
-    Temperature
-    SolidRatio
-    Density
-    Viscosity
-    SpecificHeat
-    ThermalConductivity
-    VaporPressure
-    BulkModulus
-    EnthalpyTable
-    DensityTable
-    Temperature_SolidRatio
-    RigidityModulus
-    YieldStress
-    PowerLawFluid
-    PowerLawK
-    PowerLawN
-    HerschelBulkley_Temperature
-    PowerLaw_Temperature
+    ' Fluid.IndependentVariableType codes (variablepropertyCode), by the columns each case lists
+    ' against Fluid.InterpolatedColumn: 0 temperature and 1 solids (Newtonian), 2 solids with
+    ' rigidity and yield stress, 3 power-law K and n, 5 K, n and yield stress, 4 the remaining
+    ' temperature-based rigidity and yield stress.
+    Temperature = 0
+    SolidRatio = 1
+    Temperature_SolidRatio = 2
+    PowerLawFluid = 3
+    HerschelBulkley_Temperature = 4
+    PowerLaw_Temperature = 5
+    ' Fluid property indices (fluidPropertyTypeEnum), which the columns pass to the fluid's
+    ' curve fits (CurveFitConstant, PropertyUnits).
+    Density = 0
+    Viscosity = 1
+    SpecificHeat = 2
+    ThermalConductivity = 3
+    VaporPressure = 4
+    BulkModulus = 5
+    RigidityModulus = 6
+    YieldStress = 7
+    EnthalpyTable = 8
+    DensityTable = 9
+    PowerLawK = 10
+    PowerLawN = 11
 End Enum
 
 ''' <summary>Used in DesignRequirementMgr.vb.</summary>
@@ -441,18 +447,23 @@ End Enum
 
 ''' <summary>Used in Directed_Graph.vb, SOLVMOD2.10.vb, SOLVMOD2.28.vb and 2 more.</summary>
 Public Enum PipeEndEnum
-    PipeEndK = 2 ' = CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2)
+    ' A pipe's two ends, as CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2): JctIndexAtPipeEnd
+    ' reads 1 as the upstream and 2 as the downstream end (Pipe_Cls.2.vb:223), the end outputs are
+    ' indexed 1 (inlet) and 2 (outlet), and a junction's PipeIndex(1) and (2) are its inlet and
+    ' outlet pipes (SOLVMOD2.10.vb:207-215).
+    PipeEndK = 2
     PipeEndJ = 1
-    UpstreamEnd
-    DownstreamEnd
-    pipeEndTmin
-    pipeEndTout
-    pipeEndPmin
-    pipeEndPout
-    FromNode
-    ToNode
-    PipeInput
-    PipeOutput
+    UpstreamEnd = 1
+    DownstreamEnd = 2
+    FromNode = 1
+    ToNode = 2
+    PipeInput = 1
+    PipeOutput = 2
+    ' Guessed: MaxMinPipePress ranges (SOLVMOD2.28.vb:229-233); which range each means is not shown.
+    pipeEndTmin = 4
+    pipeEndTout = 5
+    pipeEndPmin = 6
+    pipeEndPout = 7
 End Enum
 
 ''' <summary>Used in HeatExchanger.11.vb, Pump.21.vb.</summary>
@@ -1294,24 +1305,34 @@ Public Enum UnitTypesEnum
 End Enum
 
 ''' <summary>Used in AnalysisSetup/ForcesData.vb.</summary>
+''' <remarks>
+''' Slots of DOTCtrlData, filled 1 to 29 in Optimization_Mod.31.vb (slot 0 unused). Evidence: the
+''' first four reals checked >= 0 are the four ParamIsReal tolerance slots 5-8 in order; the counts
+''' checked > 0 are the ParamIsInteger iteration slots 1-4 (1 "Maximum Iterations", 3 "Maximum
+''' Sub-Problem Iterations") and the integer counts 13, 14; BetaInitial = 1 is the Beta goal seek
+''' method (slot 26, stored from CMB_GoalSeekingMethod), BetaDivisor the beta, -1 automatic (27);
+''' PrintLevel the print level 0-7 (18), ScaledDerivatives the gradient method (20),
+''' ScaledDesignVariables the design variable scaled value (21), GoalWght the goal weighting (24),
+''' MaxIterSeqConvg the slot Initialize sets to 1, its compared default (25).
+''' </remarks>
 Public Enum DOTindex
-    GoalTolerance
-    GoalWeight
-    GoalObjTermination
-    DerCorrTermination
-    MaxIterations
-    MaxFuncCalls
-    MaxSubIterations
-    MaxSubIterDivisor
-    MaxAllowFeasSubIter
-    UnattnProgresTerm
-    BetaInitial
-    BetaDivisor
-    GoalWght
-    PrintLevel
-    MaxIterSeqConvg
-    ScaledDesignVariables
-    ScaledDerivatives
+    GoalTolerance = 5
+    GoalWeight = 6
+    GoalObjTermination = 7
+    DerCorrTermination = 8
+    MaxIterations = 1
+    MaxFuncCalls = 2
+    MaxSubIterations = 3
+    MaxSubIterDivisor = 4
+    MaxAllowFeasSubIter = 13
+    UnattnProgresTerm = 14
+    BetaInitial = 26
+    BetaDivisor = 27
+    GoalWght = 24
+    PrintLevel = 18
+    MaxIterSeqConvg = 25
+    ScaledDesignVariables = 21
+    ScaledDerivatives = 20
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
@@ -1337,18 +1358,20 @@ End Enum
 
 ''' <summary>Used in Fluid_Mod.vb.</summary>
 Public Enum FluidProperty
-    CPFluidDens
-    SolidDensity
-    CPFluidVisc
-    CPFluidSpecHeat
-    CPFluidThermCond
-    SaturationPressure
-    BulkModulus
-    RigidityCoef
-    YieldStress
-    CPFluidEnth
-    SlurryKConst
-    SlurryNConst
+    ' Fluid property indices, fluidPropertyTypeEnum's numbers: GetFluidPropertyText, which tests
+    ' these, is called with fluidPropertyTypeEnum values (DBManage_Fluid_Form.vb:948-965).
+    CPFluidDens = 0
+    CPFluidVisc = 1
+    CPFluidSpecHeat = 2
+    CPFluidThermCond = 3
+    SaturationPressure = 4
+    BulkModulus = 5
+    RigidityCoef = 6
+    YieldStress = 7
+    CPFluidEnth = 8
+    SlurryKConst = 10
+    SlurryNConst = 11
+    SolidDensity = 12 ' guessed: no fluid property index; past fluidPropertyMax (11), matches none
 End Enum
 
 ''' <summary>Used in SolveMod.45.vb.</summary>
@@ -1380,17 +1403,21 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
 Public Enum CompTypeEnum
-    compJctMerge
-    compMeter
-    compPump
-    comptypeCOMPRESSOR
-    comptypeVALVE_BV
-    comptypeVALVE_GV
-    comptypeVALVE_NV
-    comptypeVALVE_CV
-    comptypeVALVE_PRV
-    comptypeHEATEX
-    comptypeRESERVOIR
+    ' JctType codes and NumberOfComponentTypes indices (JunctionTypeEnum): the pumps (listed as
+    ' "Compressors/Fans"), the heat exchangers, the tanks; the five valve kinds GraphData_Form.19.vb
+    ' sums and lists together are the five valve junction types (which name is which is not shown).
+    compPump = 17
+    comptypeCOMPRESSOR = 17
+    comptypeVALVE_BV = 8
+    comptypeVALVE_GV = 10
+    comptypeVALVE_NV = 27
+    comptypeVALVE_CV = 9
+    comptypeVALVE_PRV = 21
+    comptypeHEATEX = 15
+    comptypeRESERVOIR = 2
+    ' Guessed: no junction type here; past MaxJctType (29), so they match none.
+    compJctMerge = 30
+    compMeter = 31
     CompTypeValve = 8 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (JValve / JHeatExch follow)
     CompTypeHeatExchanger = 15
 End Enum
@@ -1408,28 +1435,34 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_Module.2.vb, Workspace_Layers_Module.4.vb.</summary>
 Public Enum LayerObjectTypeEnum
-    LayerObjectTypeJunction
-    LayerObjectTypePipe
-    LayerObjectTypeAnnotation
-    Pipe
-    Junction
-    Annotation
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186),
+    ' 4 annotation (AnnotationMgr_Form.vb:202-210).
+    LayerObjectTypeJunction = 1
+    LayerObjectTypePipe = 2
+    LayerObjectTypeAnnotation = 4
+    Pipe = 2
+    Junction = 1
+    Annotation = 4
 End Enum
 
 ''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.11.vb, Insulation.vb and 4 more.</summary>
 Public Enum CurveFitTypeEnum
-    fitPolynomial
-    PointPairs
-    cfEquation
-    cfXY
-    iPolynomial5
-    RawData
-    TypeNoCurveFit
-    TypeXY
-    HighPolynomial12th
-    CurveFit_Table
-    CurveFitTypePolynomial
-    CurveFitTypeTable
+    ' Curve-fit codes as the objects store them (curvefittypeEnums): 1 polynomial and 2 X-Y data for
+    ' pumps (SolveMod.77.vb:126-132, Pump.10.vb:278), heat exchangers (HeatExchanger.3.vb:55-67)
+    ' and insulation (InsulationMaterialThermal.vb:320-382); a fluid's polynomial is -3
+    ' (SOLVMOD2.15.vb:851 tests -3 where SOLVMOD2.16.vb:21 tests HighPolynomial12th), its table 2.
+    fitPolynomial = 1
+    PointPairs = 2
+    cfEquation = 1
+    cfXY = 2
+    iPolynomial5 = 1
+    RawData = 2
+    TypeNoCurveFit = 1 ' shows the fit's constants (Pump.17.vb:119)
+    TypeXY = 2
+    HighPolynomial12th = -3
+    CurveFit_Table = 2
+    CurveFitTypePolynomial = 1
+    CurveFitTypeTable = 2
 End Enum
 
 ''' <summary>Used in CommonFiles.vb, Fluid_Mod.vb, MDI_Form.11.vb and 3 more.</summary>
@@ -1489,28 +1522,34 @@ End Enum
 
 ''' <summary>Used in EPANetFile.3.vb, Pump.6.vb, Solver3.vb.</summary>
 Public Enum PumpTypes
-    CurveTypeSetting
-    Centrifugal
-    PDPump
-    DefaultPump
-    FixedFlow
-    FixedFlowRate
-    FixedHead
-    FixedPressureRise
-    FixedPRRatio
-    typePump
-    typeCompressor
+    ' The pump's PumpType codes (SolveMod.46.vb:448-461): 0 the curve pump, 1 fixed volume flow, 2
+    ' fixed mass flow, 3 fixed head, 4 fixed pressure rise, 5 the unitless ratio, 6 the
+    ' displacement pump whose flow is volume times density.
+    CurveTypeSetting = 0
+    Centrifugal = 0
+    PDPump = 6
+    DefaultPump = 0
+    FixedFlow = 1
+    FixedFlowRate = 2
+    FixedHead = 3
+    FixedPressureRise = 4
+    FixedPRRatio = 5
+    ' Guessed: no code shows these codes (the numbers they had).
+    typePump = 9
+    typeCompressor = 10
 End Enum
 
 ''' <summary>Used in Pump.6.vb.</summary>
 Public Enum PumpControlTypes
-    ControlFlowVolume
-    ControlFlowMass
-    ControlDischargeEGL
-    ControlDischargePressureStagnation
-    ControlSuctionEGL
-    ControlSuctionPressureStagnation
-    ControlSpeed
+    ' The pump's ControlType, PumpCtrlTypeEnum's codes; no control (0) is the speed the pump runs at
+    ' (Pump.8.vb:56: type 0 with control 0 takes a speed).
+    ControlFlowVolume = 1
+    ControlFlowMass = 2
+    ControlDischargeEGL = 3
+    ControlDischargePressureStagnation = 4
+    ControlSuctionEGL = 5
+    ControlSuctionPressureStagnation = 6
+    ControlSpeed = 0
 End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb, SolveMod.86.vb.</summary>
@@ -2905,27 +2944,32 @@ End Enum
 
 ''' <summary>Used in ControlValve_Form.3.vb, JoinManager.vb, Optimization_Mod.9.vb and 5 more.</summary>
 Public Enum specialConditionEnum
-    noflowAFT
-    ClosedPipe
-    ClosedJunction
-    DisconnectedJunction
-    Normal
-    Closed
-    Open_Renamed
-    specialConditionNone
-    specialConditionFailedClosed
-    specialConditionFailedOpen
-    specialConditionLinestart
-    specialConditionFailingPressureBoundary
-    specialConditionIgnoreRelief
-    ConditionNone
-    ConditionClosed
-    ConditionOpen
-    GSA
-    PMP_Off
-    SpecialConditionXTSPRV
-    SPECIALCOND_OPEN
-    SPECIALCOND_CLOSED
+    ' Pipe and junction SpecialCondition (and SpecialConditionSolver) codes, SpecCondEnum's: 0 none,
+    ' 1 closed, 2 open (the model data text "None"/"Closed"/"Open", Pipe_Cls.15.vb:90-96; the
+    ' pump's "Off With No Flow"/"Off With Flow Through", Pump.17.vb:45-55; the closed symbol,
+    ' Optimization_Mod.9.vb:136-251; SolveMod.78.vb: solver condition 1 is a closed period).
+    Normal = 0
+    Closed = 1
+    Open_Renamed = 2
+    ConditionNone = 0
+    ConditionClosed = 1
+    ConditionOpen = 2
+    ClosedPipe = 1
+    ClosedJunction = 1
+    SPECIALCOND_OPEN = 2
+    SPECIALCOND_CLOSED = 1
+    ' Guessed: no code shows these codes (the numbers they had).
+    noflowAFT = 0
+    DisconnectedJunction = 3
+    specialConditionNone = 7
+    specialConditionFailedClosed = 8
+    specialConditionFailedOpen = 9
+    specialConditionLinestart = 10
+    specialConditionFailingPressureBoundary = 11
+    specialConditionIgnoreRelief = 12
+    GSA = 16
+    PMP_Off = 17
+    SpecialConditionXTSPRV = 18
 End Enum
 
 ''' <summary>Used in Bend_Form.2.vb, GeneralComponent_Form_PART6.vb, Optimization_Mod.5.vb and 1 more.</summary>
@@ -3224,8 +3268,8 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum PumpCurveFitTypeEnum
-    Coefficients
-    XYData
+    Coefficients = 1 ' pump curve fits: 1 polynomial, 2 X-Y data (SolveMod.77.vb:126-132)
+    XYData = 2
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -3268,8 +3312,9 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
 Public Enum ObjectLayerLibrary
-    LayOBJ_Pipe
-    LayOBJ_Junction
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186).
+    LayOBJ_Pipe = 2
+    LayOBJ_Junction = 1
 End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
@@ -3477,11 +3522,13 @@ End Enum
 
 ''' <summary>Used in PrimaryWindowTools.vb.</summary>
 Public Enum WindowNameEnum
-    Workspace
-    Input
-    Output
-    PlotTab
-    Visual
+    ' The primary windows as PrimaryWindowEnum and the layout lines number them (FileIO_Mod.6.vb:405-418:
+    ' 1 WS, 2 MD, 3 OP, 4 GR, 5 VR).
+    Workspace = 1
+    Input = 2
+    Output = 3
+    PlotTab = 4
+    Visual = 5
 End Enum
 
 ''' <summary>Used in Venturi_Form.6.vb.</summary>
@@ -4372,18 +4419,23 @@ End Enum
 
 ''' <summary>Used in AFTGraphFunctions.2.vb, Optimization_Mod.18.vb, Pump.17.vb and 2 more.</summary>
 Public Enum controlTypeEnum
-    IfAbove
-    IfBelow
-    Always
-    ctCONTROL_SPEED
-    ctCONTROL_DISCHARGE_HEAD
-    ctCONTROL_FLOW
-    ctNONE
-    ctCONTROL_MASS_FLOW
-    ctCONTROL_DISCHARGE_PRESS
-    ctCONTROL_SUCTION_PRESS
+    ' The pump's ControlIfExceeded, PumpExceedCtrlEnum's codes (0 always, 1 above, 2 below).
+    IfAbove = 1
+    IfBelow = 2
+    Always = 0
+    ' The pump's ControlType, PumpCtrlTypeEnum's codes (0 none, 1 volume flow, 2 mass flow,
+    ' 3 discharge head, 4 discharge pressure, 6 suction pressure); the control for volume flow
+    ' (SOLVMOD2.10.vb:545) is 1.
+    ctNONE = 0
+    ctCONTROL_FLOW = 1
+    ctCONTROL_MASS_FLOW = 2
+    ctCONTROL_DISCHARGE_HEAD = 3
+    ctCONTROL_DISCHARGE_PRESS = 4
+    ctCONTROL_SUCTION_PRESS = 6
+    FlowControl = 1
+    ' Guessed from here on: no code shows these codes (numbered past PumpCtrlTypeEnum's 7).
+    ctCONTROL_SPEED = 8
     TYPE_CURVE_PAIR
-    FlowControl
     CentrifugalFlowControl
     ControlCurve
     PressureRatio
@@ -4577,7 +4629,9 @@ End Enum
 
 ''' <summary>Used in Scenario.15.vb.</summary>
 Public Enum eObjType
-    pType
+    ' A pipe is object type 2, as GetObjTag, FindParentArrayIndex (objtypesEnum.objtypePipe) and
+    ' the scenario routines' literal 2 for pipes take it.
+    pType = 2
 End Enum
 
 ''' <summary>Used in AFTGraphFunctions.vb.</summary>
@@ -4650,8 +4704,10 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.27.vb.</summary>
 Public Enum UnitsMassMoleFractionsEnum
-    langMoleFraction
-    langMassFraction
+    ' ConcentrationBasisEnum's 1 mass, 2 mole: mole input is switched with MixType 2, which
+    ' multiplies by the molecular weights as langMoleFraction does (SOLVMOD2.27.vb:65-101).
+    langMoleFraction = 2
+    langMassFraction = 1
 End Enum
 
 ''' <summary>Used in Output_Mod.3.vb.</summary>
@@ -5729,8 +5785,8 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
 Public Enum MixtureFractionUnits
-    MixtureMassFraction
-    MixtureMoleFraction
+    MixtureMassFraction = 1 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
+    MixtureMoleFraction = 2
 End Enum
 
 ''' <summary>Used in EPANetFile.3.vb.</summary>
@@ -7145,12 +7201,12 @@ End Enum
 
 ''' <summary>Used in RefProp.vb.</summary>
 Public Enum FractionUnits
-    Mole_Mole_3
+    Mole_Mole_3 = 2 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
 End Enum
 
 ''' <summary>Used in ComponentData.11.vb, RefProp.vb.</summary>
 Public Enum FractionType
-    Percent
+    Percent = 2 ' a new model's FractionUnitsType: "2 = mole based (default)" (FluidPropertiesData.vb:679-681)
 End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
