@@ -2442,14 +2442,17 @@ End Enum
 
 ''' <summary>Used in Output_Mod.7.vb, SolveMod.48.vb.</summary>
 Public Enum eSolutionMethod
-    MACH_NO_MARCH_SOLUTION
-    LENGTH_MARCH_SOLUTION
-    MACH_NO_MARCH_LENGTH_LIMIT_SOLUTION
-    LENGTH_MARCH_MACH_NO_LIMIT_SOLUTION
-    LUMPED_ADIABATIC_SOLUTION
-    LUMPED_ISOTHERMAL_SOLUTION
-    constant_density
-    isenthalpic
+    ' SolutionData.SolutionMethod's codes as ComponentData.15.vb:124-131 names them.
+    MACH_NO_MARCH_SOLUTION = 2
+    LENGTH_MARCH_SOLUTION = 3
+    MACH_NO_MARCH_LENGTH_LIMIT_SOLUTION = 4
+    LENGTH_MARCH_MACH_NO_LIMIT_SOLUTION = 5
+    LUMPED_ADIABATIC_SOLUTION = 6
+    LUMPED_ISOTHERMAL_SOLUTION = 7
+    ' The two lumped methods (SolveMod.48.vb:236); the one that needs the isothermal temperature
+    ' (set only for method 7, AS_SolutionMethodUC.4.vb:128) is 7.
+    constant_density = 7
+    isenthalpic = 6
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.5.vb, SOLVMOD2.27.vb.</summary>
@@ -3239,9 +3242,12 @@ End Enum
 
 ''' <summary>Used in AS_SolutionMethodUC.4.vb, AS_SolutionMethodUC.6.vb, SOLVMOD2.24.vb and 2 more.</summary>
 Public Enum SolutionMethodEnum
-    SolutionMethod_SolveAutomatic
-    LinearTheory
-    Linearized
+    ' 1 was the automatic path, now stored as lumped (AS_SolutionMethodUC.3.vb:269-272).
+    SolutionMethod_SolveAutomatic = 1
+    ' Guessed: no stored method is linear (the files hold 2-7, FileIO_Mod.5.vb:469,
+    ' SCENARIO.4.vb:279, and 1), so these name none of the stored codes.
+    LinearTheory = -1
+    Linearized = -2
     ' Stored method codes (SolutionCtrlInfo.SolutionMethod): 2 Mach march, 3 length march, 4 Mach
     ' march with length limits, 5 length march with Mach limits, 6 lumped adiabatic, 7 lumped
     ' isothermal.
@@ -3251,7 +3257,7 @@ Public Enum SolutionMethodEnum
     PressureLoss = 4
     ModifiedPressureLoss = 3
     AdiabaticSteamSolution = 5
-    LNSrchOnAllFlows = 9
+    LNSrchOnAllFlows = 9 ' Guessed: no code shows this code (the number it had)
 End Enum
 
 ''' <summary>Used in Pump_Form.21.vb.</summary>
@@ -5580,7 +5586,7 @@ End Enum
 
 ''' <summary>Used in SolutionProgress_Form.vb.</summary>
 Public Enum SolutionMethodStyle
-    flModifiedLumped
+    flModifiedLumped = 6 ' the lumped method run first in the user's method's place (SolveMod.49.vb:42)
 End Enum
 
 ''' <summary>Used in MDI_Form.14.vb.</summary>

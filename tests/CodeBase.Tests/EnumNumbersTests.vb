@@ -130,4 +130,27 @@ Public Class EnumNumbersTests
         Next
     End Sub
 
+    ' The stored solution method codes (2-7, ComponentData.15.vb) name the same method in the
+    ' output's solution-control list and in the solver's set-up: a new model's length march with
+    ' Mach number limits (5) is listed as such, the lumped adiabatic method (6) needs no
+    ' isothermal temperature and the lumped isothermal one (7) gets its temperature in deg. R.
+    <Test>
+    Public Sub SolutionMethodCodesNameOneMethodEach()
+        StartBehindLicenceCheck()
+        Dim List As New Windows.Forms.ListBox
+        GeneralSolutionControlInfo(List)
+        Assert.That(List.Items.Cast(Of Object).Select(Function(i) i.ToString()), Has.Some.Contains("Length March Solution Method with Mach Number Limits"))
+        With ComponentData.SolutionData
+            .SolutionMethod = 6
+            SolverError = SolverErrorEnum.NO_ERRORS
+            SetupSolutionControl()
+            Assert.That(SolverError, [Is].EqualTo(SolverErrorEnum.NO_ERRORS))
+            .SolutionMethod = 7
+            .IsothermalTemperature = 100
+            .IsothermalTemperatureUnits = "deg. F"
+            SetupSolutionControl()
+            Assert.That(.IsothermalTemperatureDegR, [Is].EqualTo(559.67).Within(0.01))
+        End With
+    End Sub
+
 End Class
