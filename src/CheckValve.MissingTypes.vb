@@ -44,11 +44,11 @@ Partial Class CheckValve
     End Enum
     ''' <summary>Used in CheckValve_Form.8.vb.</summary>
     Public Enum checkvalveLossTypeEnum
-        checkvalvelossCv
-        checkvalvelossKvConstant
-        checkvalvelossKconstant
-        checkvalvelossResistanceCurve
-        checkvalvelossK
+        checkvalvelossCv = 0 ' the check valve's codes (CheckValve.4.vb:69-85): 0 Cv, 7 Kv, 1 K, 3 curve
+        checkvalvelossKvConstant = 7
+        checkvalvelossKconstant = 1
+        checkvalvelossResistanceCurve = 3
+        checkvalvelossK = 2 ' stores no value, as the curve: the K variable
     End Enum
     ''' <summary>Used in CheckValve.5.vb.</summary>
     Public Enum checkvalveOptimizationType

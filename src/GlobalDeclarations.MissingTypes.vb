@@ -414,9 +414,9 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in CheckValve.3.vb, HeatExchanger.5.vb, SolveMod.55.vb.</summary>
     Public Enum LossTypeEnum
-        lossKvUnits
-        kOff
-        User
+        lossKvUnits = 7 ' a check valve's Kv (CheckValve.3.vb:650 converts it to Cv; CheckValve.4.vb:75)
+        kOff = 1 ' Guessed
+        User = 2 ' Guessed
     End Enum
     ''' <summary>Used in Workspace_Mod.10.vb.</summary>
     Public Enum ModelStatusConstants

@@ -383,17 +383,21 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in UndefinedObjects_UC.vb.
     Friend Const MaxPropsPerItem As Integer = 100 ' the largest property-check list an item keeps (Pump.9.vb:124)
 
-    ' First used in Valve_Form.11.vb.
-    Friend Const VLT_HB_REDUCEDPORT As Integer = 0
-    Friend Const VLT_HB_DARBY3K As Integer = 1
-    Friend Const VLT_USER_RESISTCURVE As Integer = 2
-    Friend Const VLT_HB_EQUIVLEVGTH As Integer = 3
-    Friend Const VLT_HB_KCONST As Integer = 4
-    Friend Const VLT_USER_KCONST As Integer = 5
-    Friend Const VLT_USER_CVCONST As Integer = 6
+    ' First used in Valve_Form.11.vb. The valve's LossType codes that its window writes
+    ' (Valve_Form.13.vb:114-131: Cv 0, Kv 7, K 1 from either source, resistance curve 3,
+    ' equivalent length 10, Darby 3K 9, reduced port 13); the varying Cv and K take
+    ' lossModelEnum's Cv polynomial (5) and K variable (2). The user's equivalent length type is
+    ' also 3 (equivLengthLossTypeValveEnum.equivLengthLossTypeValveUser).
+    Friend Const VLT_HB_REDUCEDPORT As Integer = 13
+    Friend Const VLT_HB_DARBY3K As Integer = 9
+    Friend Const VLT_USER_RESISTCURVE As Integer = 3
+    Friend Const VLT_HB_EQUIVLEVGTH As Integer = 10
+    Friend Const VLT_HB_KCONST As Integer = 1
+    Friend Const VLT_USER_KCONST As Integer = 1
+    Friend Const VLT_USER_CVCONST As Integer = 0
     Friend Const VLT_USER_KVCONST As Integer = 7
-    Friend Const VLT_USER_CVVARY As Integer = 8
-    Friend Const VLT_USER_KCONSTVARY As Integer = 9
+    Friend Const VLT_USER_CVVARY As Integer = 5
+    Friend Const VLT_USER_KCONSTVARY As Integer = 2
     Friend Const TransientDataIndexFirstTransient As Integer = 10
     Friend Const TransientDataIndexSecondTransient As Integer = 11
     Friend Const TransientEventIndexEvent1 As Integer = 12

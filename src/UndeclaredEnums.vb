@@ -1615,14 +1615,16 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
 Public Enum ReliefValveLossTypeConstants
-    CvConstant
-    KvConstant
-    EffectiveAreaConstant
-    KConstant
-    CaplugVariable
-    CvVariable
-    KvVariable
-    KVariable
+    ' The relief valve's LossType codes (ReliefValve.5.vb:29-52): the form's options write 0 Cv, 7 Kv,
+    ' 12 Cd with area, 1 K, 3 resistance curve, 5 Cv variable, 8 Kv variable; 2 is K variable.
+    CvConstant = 0
+    KvConstant = 7
+    EffectiveAreaConstant = 12
+    KConstant = 1
+    CaplugVariable = 3
+    CvVariable = 5
+    KvVariable = 8
+    KVariable = 2
 End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
@@ -1706,15 +1708,15 @@ End Enum
 
 ''' <summary>Used in CheckValve_Form.7.vb, Valve.10.vb.</summary>
 Public Enum LossTypes
-    optEquiv
-    optLossCv
-    optLoss
-    optCVCdA
-    CheckValveK
-    KvConstant
-    Constant
-    CheckValveCast
-    CheckValveCurve
+    optEquiv = 10 ' the valve's equivalent length (Valve.vb:72)
+    optLossCv = 18 ' Guessed: no code shows it; off 1, the K
+    optLoss = 7 ' the valve's Kv (converted to Cv, Valve.10.vb:425) and Cv (Valve.10.vb:536: a Kv or Cv valve)
+    optCVCdA = 0
+    CheckValveK = 0 ' the check valve's Cv, Kv, K and curve as the form shows them (CheckValve.4.vb:69-85)
+    KvConstant = 7
+    Constant = 1
+    CheckValveCast = 19 ' Guessed: no code shows it; off 7, the Kv
+    CheckValveCurve = 3
 End Enum
 
 ''' <summary>Used in Fluid_Mod.vb.</summary>
@@ -1927,10 +1929,10 @@ End Enum
 
 ''' <summary>Used in CheckValve.2.vb.</summary>
 Public Enum lossvaluetypeEnum
-    ReadValue
-    ReadTSOR
-    ReadKv
-    CurveFitK
+    ReadValue = 0 ' Guessed
+    ReadTSOR = 0 ' the check valve's Cv, Kv and K (CheckValve.4.vb:69-82), as the messages name them
+    ReadKv = 7
+    CurveFitK = 1
 End Enum
 
 ''' <summary>Used in Valve_Cls.vb.</summary>
@@ -2080,14 +2082,15 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.8.vb.</summary>
 Public Enum JctLossTypeEnum
-    Constant_Cv
-    Constant_Kv_ZeroLift
-    Constant_K
-    Constant_Cv_ZeroLift
-    TableLift_vs_Cv
-    Variable_Cv
-    Variable_Kv
-    Constant_CdA
+    ' The relief valve's LossType codes as its form reads them into its options (ReliefValve.5.vb:29-52).
+    Constant_Cv = 0
+    Constant_Kv_ZeroLift = 7
+    Constant_K = 1
+    Constant_Cv_ZeroLift = 18 ' Guessed: no code shows it; off 3, the resistance curve
+    TableLift_vs_Cv = 3
+    Variable_Cv = 5
+    Variable_Kv = 8
+    Constant_CdA = 12
 End Enum
 
 ''' <summary>Used in SolveMod.78.vb.</summary>
@@ -2163,17 +2166,18 @@ End Enum
 
 ''' <summary>Used in ReliefValve.2.vb.</summary>
 Public Enum reliefvalveLossTypeEnum
-    reliefValveLossTypeConstantCV
-    reliefValveLossTypeConstantK
-    reliefValveLossTypeVariableCurveFit
-    reliefValveLossTypeVariableXY
-    reliefValveLossTypeVariableCv
-    reliefValveLossTypeConstantKv
-    reliefValveLossTypeVariableKv
-    reliefValveLossTypeEffectiveOrificeArea_API
-    reliefValveLossTypeEffectiveOrificeArea_BSI
-    reliefValveLossTypeEffectiveOrificeArea_General
-    reliefValveLossTypeConstantCdA
+    ' The relief valve's LossType codes (ReliefValve.5.vb:29-52).
+    reliefValveLossTypeConstantCV = 0
+    reliefValveLossTypeConstantK = 1
+    reliefValveLossTypeVariableCurveFit = 2
+    reliefValveLossTypeVariableXY = 3
+    reliefValveLossTypeVariableCv = 5
+    reliefValveLossTypeConstantKv = 7
+    reliefValveLossTypeVariableKv = 8
+    reliefValveLossTypeEffectiveOrificeArea_API = 18 ' Guessed: no code shows these; off 7 and 8, the Kv types
+    reliefValveLossTypeEffectiveOrificeArea_BSI = 19
+    reliefValveLossTypeEffectiveOrificeArea_General = 20
+    reliefValveLossTypeConstantCdA = 12
 End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
@@ -5183,67 +5187,79 @@ End Enum
 
 ''' <summary>Used in CheckValve.3.vb, CheckValve.7.vb, CheckValve.vb and 10 more.</summary>
 Public Enum losstypeEnum
-    UserSpecLoss
-    HeadLoss
-    udefConstantLossEnum
-    udefKvEquationEnum
-    udefConstantKEnum
-    udefCurveFitFofThetaEnum
-    udefCurveFitFofXposnEnum
-    hlkCdA
-    xTcurve
-    LossValue
-    LossCoeff
-    MassFlowRate
-    HeatExchLossCoeffRatedFlowCols
-    HeatExchLossCoeffVsFlow
-    ZeroLoss
-    ROWELink
-    lossCoefficient
-    lossFanno
-    lossCrane
-    FannoFlowGivenCd
-    UserGiven
-    intDetailed
-    intSimple
-    losstypeCV_OR_KV
-    losstypeNUMBER_OF_VELOCITY_HEADS
-    losstypeCV_POINTS_FROM_TABLE
-    losstypeKV_POINTS_FROM_TABLE
-    lossCv
-    lossK
-    lossKv
-    LossValueCv
-    LossValueXt
-    LossValueKv
-    LossValueCvXt
-    LossValueK
-    LossValueF
-    lossKLUnits
-    lossCvUnits
-    lossKvUnits
-    lossCdA
-    lossEnumCd
-    lossEnumCdInlineClose
-    lossEnumKConstantUser
-    lossEnumKConstantCalc
-    lossEnumResistanceCurve
-    lsValveCurve
-    lsCdA
-    lsValveOpenSpec
-    lsDimRatio
+    ' Each junction's LossType codes, as its own code writes and shows them (lossModelEnum's numbers):
+    ' 0 Cv, 1 K, 2 K variable, 3 resistance curve, 5 Cv variable, 7 Kv, 8 Kv variable, 12 CdA, 14
+    ' inline Cd; tees 0 post-loss, 1 detailed, 2 simple (TeeWye.vb:220-229). Heat exchanger
+    ' (HeatExchanger.5.vb:41-52, .3.vb:46-62): 1 K, 2 and 3 the curves that read raw data. Check
+    ' valve (CheckValve.4.vb:69-85): 0 Cv, 7 Kv, 1 K, 2, 3. Valve (Valve_Cls_A.vb:243-252, SolveMod.78):
+    ' 0 Cv, 1 K, 7 Kv; the change-parameter rows (ValveInstance.vb, ComponentData.8.vb) pair the two
+    ' with xT and percent open (0, 7), the third takes a zero value (K, 1). Relief valve
+    ' (ReliefValve.5.vb:29-52, .9.vb:599, .10.vb:444): 0, 7, 1, 5 and 8 with xT, 12 Cd with area;
+    ' the two variable ones (5, 8) stand in one case, which is which is not shown. Solver
+    ' (SOLVMOD2.31.vb): the user's value is returned as a Cv, a Kv converted, 5 and 8 the tables.
+    ' Orifice (Orifice_Form.7.vb:114-121): 0 Cd, 1 K, 3 curve, 14 inline Cd. Members no code
+    ' shows keep their guessed numbers.
+    UserSpecLoss = 2
+    HeadLoss = 3
+    udefConstantLossEnum = 0
+    udefKvEquationEnum = 7
+    udefConstantKEnum = 1
+    udefCurveFitFofThetaEnum = 2
+    udefCurveFitFofXposnEnum = 3
+    hlkCdA = 18 ' Guessed: no code shows it; off 7, a valve's Kv
+    xTcurve = 8 ' Guessed
+    LossValue = 1
+    LossCoeff = 2
+    MassFlowRate = 3
+    HeatExchLossCoeffRatedFlowCols = 12 ' Guessed
+    HeatExchLossCoeffVsFlow = 13 ' Guessed
+    ZeroLoss = 14 ' Guessed
+    ROWELink = 15 ' Guessed
+    lossCoefficient = 0
+    lossFanno = 1
+    lossCrane = 7
+    FannoFlowGivenCd = 19 ' Guessed
+    UserGiven = 20 ' Guessed
+    intDetailed = 1
+    intSimple = 2
+    losstypeCV_OR_KV = 7
+    losstypeNUMBER_OF_VELOCITY_HEADS = 0
+    losstypeCV_POINTS_FROM_TABLE = 5
+    losstypeKV_POINTS_FROM_TABLE = 8
+    lossCv = 0
+    lossK = 1
+    lossKv = 7
+    LossValueCv = 0
+    LossValueXt = 8
+    LossValueKv = 7
+    LossValueCvXt = 5
+    LossValueK = 1
+    LossValueF = 12
+    lossKLUnits = 1
+    lossCvUnits = 0
+    lossKvUnits = 7
+    lossCdA = 39 ' Guessed
+    lossEnumCd = 0
+    lossEnumCdInlineClose = 14
+    lossEnumKConstantUser = 1
+    lossEnumKConstantCalc = 43 ' Guessed
+    lossEnumResistanceCurve = 3
+    lsValveCurve = 0
+    lsCdA = 1
+    lsValveOpenSpec = 7
+    lsDimRatio = 48 ' Guessed
 End Enum
 
 ''' <summary>Used in ControlValve.vb, JunctionCommon.4.vb, Valve_Cls.vb.</summary>
 Public Enum ValveLossTypeEnum
-    ValveLossCV
-    ValveLossK
-    valveLossTypeCv
-    valveLossTypeKv
-    valveLossTypeEquivLength
-    valveLossTypeCvCurveFit
-    valveLossTypeSystemHead
-    LossTypeBaseAreaRatio
+    ValveLossCV = 0 ' the control valve's LossType: 0 Cv, 1 K, 7 Kv (ControlValve.2.vb:105-123)
+    ValveLossK = 1
+    valveLossTypeCv = 0 ' the valve's: 0 Cv, 7 Kv (Valve_Cls_A.vb:243-252), 10 equivalent length (Valve.vb:72)
+    valveLossTypeKv = 7
+    valveLossTypeEquivLength = 10
+    valveLossTypeCvCurveFit = 5 ' the Cv polynomial (lossModelEnum.lossModelCvPolynomial)
+    valveLossTypeSystemHead = 6 ' Guessed
+    LossTypeBaseAreaRatio = 18 ' Guessed: no code shows it; off 7, the Kv
 End Enum
 
 ''' <summary>Used in SOLVMOD2.28.vb, SOLVMOD2.7.vb.</summary>
@@ -6292,7 +6308,7 @@ End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
 Public Enum zTeeLossTypeEnum
-    SimpleTee
+    SimpleTee = 2 ' a tee's simple loss (TeeWye.vb:222)
 End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb.</summary>

@@ -153,4 +153,53 @@ Public Class EnumNumbersTests
         End With
     End Sub
 
+    ' A check valve's and a relief valve's window shows the Kv loss model its junction holds (7,
+    ' the code the junctions' own code writes and lists) and writes it back on OK.
+    <Test>
+    Public Sub ValveWindowsKeepTheLossModelTheyShow()
+        StartBehindLicenceCheck()
+        Dim Cancel As Boolean
+        For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE}
+            Dim Index As Integer = BuildTwoPipeModel(Kind)
+            Dim Loss As Object = JctObj(Index).SpecificJunctionType
+            Loss.LossType = 7
+            Loss.LossValueUser = 20
+            Dim Checked As Boolean
+            FORMWorkspace.WorkspaceJctIndex = Index
+            Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+                Function(F)
+                    If TypeOf F Is CheckValve_Form Then
+                        Checked = CType(F, CheckValve_Form).OPT_Loss_KvConstant.Checked
+                    ElseIf TypeOf F Is ReliefValve_Form Then
+                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked
+                    Else
+                        Return False
+                    End If
+                    CType(F, Object).BTN_OK.PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null, Kind.ToString())
+            Assert.That(Checked, [Is].True, Kind.ToString())
+            Assert.That(JctObj(Index).SpecificJunctionType.LossType, [Is].EqualTo(7), Kind.ToString())
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Next
+    End Sub
+
+    ' The solver takes a valve's Cv as the user entered it and converts a Kv (Cv_From_K_Arrow),
+    ' with no estimate from the flow.
+    <Test>
+    Public Sub SolverTakesTheValvesOwnCvOrKv()
+        StartBehindLicenceCheck()
+        Dim Index As Integer = BuildTwoPipeModel(JunctionTypeEnum.VALVE)
+        PipeObj(JctObj(Index).PipeIndex(1)).OutputFlowPipe = 1.0
+        Dim Estimated As Boolean
+        For Each Code In {0, 7}
+            JctObj(Index).JValve.LossType = Code
+            JctObj(Index).JValve.LossValueUser = 20
+            Dim Cv As Single = Cv_From_K_Arrow(Index, -1, Estimated)
+            Assert.That(Estimated, [Is].False, Code.ToString())
+            Assert.That(Cv, [Is].EqualTo(If(Code = 0, 20.0F, Kv_To_Cv(20))).Within(0.001), Code.ToString())
+        Next
+    End Sub
+
 End Class
