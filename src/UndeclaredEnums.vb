@@ -475,17 +475,19 @@ End Enum
 
 ''' <summary>Used in DesignRequirementMgr.vb.</summary>
 Public Enum UnitEnum
-    drICVCONST
-    drPCT
-    drIDELTAPRES
-    drIPRESSURE
-    drIPOWER
-    drIMFLOWRATE
-    drIPRESSUREGRADIENT
-    drITEMPERATURE
-    drIVELOCITY
-    drIFLOWRATE
-    drIEnthalpy
+    ' A design requirement's unit family (shown with GetCustomDisplayUnit, SizingDesignRequirements_UC.8.vb:419):
+    ' the family constants of the same names (GlobalDeclarations.vb:774-818).
+    drICVCONST = 31
+    drPCT = 22
+    drIDELTAPRES = 11
+    drIPRESSURE = 6
+    drIPOWER = 9
+    drIMFLOWRATE = 5
+    drIPRESSUREGRADIENT = 13
+    drITEMPERATURE = 7
+    drIVELOCITY = 3
+    drIFLOWRATE = 4
+    drIEnthalpy = 21
 End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
@@ -1281,27 +1283,29 @@ End Enum
 
 ''' <summary>Used in CurveFit_Form.5.vb.</summary>
 Public Enum UnitTypesEnum
-    CompressorEfficiency_RENVEVIA
-    VolFlowRate_RENVEVIA
-    MassFlowRate_RENVEVIA
-    Velocity_RENVEVIA
-    AbsoluteOrDeltaHead_RENVEVIA
-    Absolute_Pressure_RENVEVIA
-    Differential_Pressure_RENVEVIA
-    CorrectedPower_RENVEVIA
-    Temperature_RENVEVIA
-    VolumetricFlowRateFlowFactor_RENVEVIA
-    KvLossFactor_RENVEVIA
-    HeatTransferRate_RENVEVIA
-    OverallHeatTranferCoefficient_RENVEVIA
-    Density_RENVEVIA
-    Enthalpy_RENVEVIA
-    Absolute_or_Kinematic_Viscosity_RENVEVIA
-    SpecificHeat_RENVEVIA
-    ThermalConductivity_RENVEVIA
-    Stress_RENVEVIA
-    ShearRate_RENVEVIA
-    Acceleration_RENVEVIA
+    ' Unit families (LoadUnitsInCombo, GetRENVEVIAInternalUnit): the family constants of the same
+    ' names (GlobalDeclarations.vb:774-818); efficiency and ratios are percent (22), head a length (0).
+    CompressorEfficiency_RENVEVIA = 22
+    VolFlowRate_RENVEVIA = 4
+    MassFlowRate_RENVEVIA = 5
+    Velocity_RENVEVIA = 3
+    AbsoluteOrDeltaHead_RENVEVIA = 0
+    Absolute_Pressure_RENVEVIA = 12
+    Differential_Pressure_RENVEVIA = 11
+    CorrectedPower_RENVEVIA = 9
+    Temperature_RENVEVIA = 7
+    VolumetricFlowRateFlowFactor_RENVEVIA = 31
+    KvLossFactor_RENVEVIA = 40
+    HeatTransferRate_RENVEVIA = 25
+    OverallHeatTranferCoefficient_RENVEVIA = 17
+    Density_RENVEVIA = 8
+    Enthalpy_RENVEVIA = 21
+    Absolute_or_Kinematic_Viscosity_RENVEVIA = 19
+    SpecificHeat_RENVEVIA = 16
+    ThermalConductivity_RENVEVIA = 15
+    Stress_RENVEVIA = 12 ' as a bulk modulus is shown (Pipe_Cls.11.vb:311)
+    ShearRate_RENVEVIA = 39
+    Acceleration_RENVEVIA = 41
 End Enum
 
 ''' <summary>Used in AnalysisSetup/ForcesData.vb.</summary>
@@ -1487,17 +1491,20 @@ End Enum
 
 ''' <summary>Used in Pump.17.vb.</summary>
 Public Enum engineeringUnitEnum
-    de
-    da
-    dt
-    dd
-    dm
-    dk
-    dp
-    dl
-    di
-    dv
-    eff
+    ' Unit families of the pump's popup lines, as the pump window loads those units (Pump_Form.10.vb:24
+    ' diameter, .13.vb:412 pressure, .15.vb:382/435/453 length, mass flow and pressure difference,
+    ' .16.vb:158 volume flow); the others by the family constants' names (GlobalDeclarations.vb:774-818).
+    de = 10
+    da = 6
+    dt = 7
+    dd = 8
+    dm = 5
+    dk = 4
+    dp = 11
+    dl = 0
+    di = 10
+    dv = 2
+    eff = 22
 End Enum
 
 ''' <summary>Used in HeatExchanger_Form.13.vb, Tank.7.vb.</summary>
@@ -1957,10 +1964,10 @@ Public Enum ValveType
     Item2
     Item1
     Pressure
-    PRV
-    PSV
-    FCV
-    PDCV
+    PRV = 0 ' the control valve's ValveType as its window writes it (ControlValve_Form.9.vb:243-252)
+    PSV = 1
+    FCV = 2
+    PDCV = 3
 End Enum
 
 ''' <summary>Used in CurveFit_Form.15.vb, Junction_Mod.10.vb, Pipe_Cls.15.vb and 1 more.</summary>
@@ -3695,9 +3702,9 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.8.vb.</summary>
 Public Enum JReliefValveTypeEnum
-    Internal_Valve
-    Exit_Valve
-    Inline_Exit_Valve
+    Internal_Valve = 1 ' the relief valve's ValveType (ReliefValve.5.vb:160-165)
+    Exit_Valve = 2
+    Inline_Exit_Valve = 3
 End Enum
 
 ''' <summary>Used in SolveMod.35.vb.</summary>
@@ -3824,47 +3831,48 @@ End Enum
 
 ''' <summary>Used in ChangeUnits_Form.vb, ComponentData.8.vb, CurveFit_Form.30.vb and 10 more.</summary>
 Public Enum UnitTypeENUM
-    UNITS_Length
-    UNITS_Mass_RateLbm
-    UNITS_Volume_Rate
-    DiameterUnitType
-    DiameterSmallUnitType
-    PressureUnitType
-    PressureHeadUnitType
-    PressureHeadLowUnitType
-    TemperatureUnitType
-    FlowrateUnitType
-    UnitTypeLength
-    utThrmCond
-    utSpecHeat
-    utLiqDensity
-    unittypeTime
-    unittypePRESSURE
-    utTIME
-    iNONE
-    Pressure
-    ABSPressure
-    DPPressure
-    Manometric
-    NegPressure
-    WaterPressure
-    PercentOpen
-    Ratio
-    Counter
-    Speed
-    Temperature
-    unittypeLubricatnts
-    unittypeCivil
-    unittypePipeline
-    unittypeducting
-    unittypeslurry
-    unittypeCompressedAir
-    iDiameter
-    iDensity
-    iLength
-    iTemperature
-    iArea
-    unittypeTemperature
+    ' Unit families: the family constants of the same names (GlobalDeclarations.vb:774-818).
+    UNITS_Length = 0
+    UNITS_Mass_RateLbm = 5
+    UNITS_Volume_Rate = 4
+    DiameterUnitType = 10
+    DiameterSmallUnitType = 10 ' the one diameter family
+    PressureUnitType = 6
+    PressureHeadUnitType = 45 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    PressureHeadLowUnitType = 46 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    TemperatureUnitType = 7
+    FlowrateUnitType = 47 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    UnitTypeLength = 0
+    utThrmCond = 15
+    utSpecHeat = 16
+    utLiqDensity = 8
+    unittypeTime = 24
+    unittypePRESSURE = 6
+    utTIME = 24
+    iNONE = -1 ' NO_UNITS
+    Pressure = 6
+    ABSPressure = 12
+    DPPressure = 11
+    Manometric = 48 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    NegPressure = 49 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    WaterPressure = 50 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    PercentOpen = 22
+    Ratio = 51 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    Counter = 52 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    Speed = 53 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    Temperature = 7
+    unittypeLubricatnts = 0 ' the unit industries: the check boxes of OptionsUnitSystem_UC.vb:112-140 (0 petroleum to 4 slurry)
+    unittypeCivil = 1
+    unittypePipeline = 2
+    unittypeducting = 3
+    unittypeslurry = 4
+    unittypeCompressedAir = 34 ' Guessed: no code shows it
+    iDiameter = 10
+    iDensity = 8
+    iLength = 0
+    iTemperature = 7
+    iArea = 1
+    unittypeTemperature = 7
 End Enum
 
 ''' <summary>Used in Pipe_Cls.27.vb.</summary>
@@ -4850,9 +4858,9 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
 Public Enum ReliefValveTypeConstants
-    Internal
-    [Exit]
-    InlineExit
+    Internal = 1 ' the relief valve's ValveType: 1 internal, 2 at exit, 3 inline exit (ReliefValve.5.vb:160-165, .9.vb:497-509)
+    [Exit] = 2
+    InlineExit = 3
 End Enum
 
 ''' <summary>Used in PumpSuggestForm.5.vb.</summary>
@@ -5021,8 +5029,8 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.31.vb.</summary>
 Public Enum JctreliefvalveEnum
-    outletopenreliefvalve
-    outletvalvevalve
+    outletopenreliefvalve = 2 ' the two exit types (ReliefValve.5.vb:160-165): at exit, open;
+    outletvalvevalve = 3 ' inline exit, with its back pressure and two pipes (SolveMod.11.vb:955)
 End Enum
 
 ''' <summary>Used in Bend_Form.4.vb.</summary>

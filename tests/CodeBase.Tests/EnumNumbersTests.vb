@@ -153,17 +153,23 @@ Public Class EnumNumbersTests
         End With
     End Sub
 
-    ' A check valve's and a relief valve's window shows the Kv loss model its junction holds (7,
-    ' the code the junctions' own code writes and lists) and writes it back on OK.
+    ' A valve window shows the codes its junction holds, as the junction's own code writes and
+    ' lists them, and writes them back on OK: a check valve's and a relief valve's Kv loss model
+    ' (7), a relief valve at an exit (2), a flow control valve (2).
     <Test>
-    Public Sub ValveWindowsKeepTheLossModelTheyShow()
+    Public Sub ValveWindowsShowAndKeepTheirJunctionsCodes()
         StartBehindLicenceCheck()
         Dim Cancel As Boolean
-        For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE}
+        For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE}
             Dim Index As Integer = BuildTwoPipeModel(Kind)
-            Dim Loss As Object = JctObj(Index).SpecificJunctionType
-            Loss.LossType = 7
-            Loss.LossValueUser = 20
+            Dim Valve As Object = JctObj(Index).SpecificJunctionType
+            If Kind = JunctionTypeEnum.CONTROL_VALVE Then
+                Valve.ValveType = 2
+            Else
+                Valve.LossType = 7
+                Valve.LossValueUser = 20
+                If Kind = JunctionTypeEnum.RELIEF_VALVE Then Valve.ValveType = 2
+            End If
             Dim Checked As Boolean
             FORMWorkspace.WorkspaceJctIndex = Index
             Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
@@ -171,7 +177,9 @@ Public Class EnumNumbersTests
                     If TypeOf F Is CheckValve_Form Then
                         Checked = CType(F, CheckValve_Form).OPT_Loss_KvConstant.Checked
                     ElseIf TypeOf F Is ReliefValve_Form Then
-                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked
+                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked And CType(F, ReliefValve_Form).OPT_ValveType_Exit.Checked
+                    ElseIf TypeOf F Is ControlValve_Form Then
+                        Checked = CType(F, ControlValve_Form).OPT_ValveType_FCV.Checked
                     Else
                         Return False
                     End If
@@ -180,7 +188,11 @@ Public Class EnumNumbersTests
                 End Function)
             Assert.That(Log.Failure, [Is].Null, Kind.ToString())
             Assert.That(Checked, [Is].True, Kind.ToString())
-            Assert.That(JctObj(Index).SpecificJunctionType.LossType, [Is].EqualTo(7), Kind.ToString())
+            If Kind = JunctionTypeEnum.CONTROL_VALVE Then
+                Assert.That(JctObj(Index).JControlValve.ValveType, [Is].EqualTo(2), Kind.ToString())
+            Else
+                Assert.That(JctObj(Index).SpecificJunctionType.LossType, [Is].EqualTo(7), Kind.ToString())
+            End If
             ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
         Next
     End Sub
