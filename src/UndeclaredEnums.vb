@@ -573,18 +573,21 @@ End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
 Public Enum FluidCurveType
-    functionLogTemplate
-    polynomialDataType
-    interpolatedDataType
-    functionMuType
-    angaretisDataType
-    andradeApproxDataType
-    vaporPressureFunctionType
-    davidsonHarrisonDataType
-    functionAwkTemplate
-    gsaDataType
-    muFunctionType
-    modifiedLogFunctionType
+    ' A fluid property's curve-fit code (curvefittypeEnums): the log function 10^(a + b/T + c log T ...)
+    ' -7, the viscosity function -6, the vapour pressure function -5, the fluid polynomial -3, X-Y data 2,
+    ' as the quick graph draws them (DBManage_Fluid_Form.vb:395-605, 821-828).
+    functionLogTemplate = -7
+    polynomialDataType = -3
+    interpolatedDataType = 2
+    functionMuType = -6
+    angaretisDataType = 4 ' Guessed
+    andradeApproxDataType = 5 ' Guessed
+    vaporPressureFunctionType = -5
+    davidsonHarrisonDataType = 7 ' Guessed
+    functionAwkTemplate = 8 ' Guessed
+    gsaDataType = 9 ' Guessed
+    muFunctionType = -6
+    modifiedLogFunctionType = -7
 End Enum
 
 ''' <summary>Used in AS_ParametricStudyUC.4.vb, AnalysisSetup/PulsationData.vb, AssignedPressure_Form.3.vb and 28 more.</summary>
@@ -641,9 +644,9 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.5.vb.</summary>
 Public Enum HTResistanceEnum
-    HTR_WALL
-    HTR_SOIL
-    HTR_EXTERN
+    HTR_WALL = 3 ' the pipe's resistance rows: 1 inner convection, 2 wall, 3-5 insulation layers, 6 outer convection (Pipe_Cls.11.vb:611-687); this one reads an insulation row's fields, 'the 3rd resistance' (Pipe_Cls.5.vb:233)
+    HTR_SOIL = 1 ' Guessed
+    HTR_EXTERN = 6 ' the outer convection row (Pipe_Cls.11.vb:683-687)
 End Enum
 
 ''' <summary>Used in Pipe_Cls.10.vb.</summary>
@@ -7573,7 +7576,7 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.35.vb.</summary>
 Public Enum AFTTipTypes
-    CalcJSPL_dB
+    CalcJSPL_dB = 69 ' the junction output number of the sound power level (AFTAPIParameters.7.vb:587)
 End Enum
 
 ''' <summary>Used in Separator.vb.</summary>

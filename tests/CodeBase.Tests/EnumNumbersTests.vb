@@ -214,4 +214,23 @@ Public Class EnumNumbersTests
         Next
     End Sub
 
+    ' The solver's sound power level check (CheckSoundPowerLevel) reads the junction output it
+    ' names (69) and posts its warning as a message type the message manager keeps.
+    <Test>
+    Public Sub SoundPowerWarningReachesTheMessages()
+        StartBehindLicenceCheck()
+        Dim Index As Integer = BuildTwoPipeModel(JunctionTypeEnum.BRANCH)
+        Dim Shown As Integer = ComponentData.JctOutputParams(69).DisplayStatus
+        Try
+            ComponentData.JctOutputParams(69).DisplayStatus = 1
+            JctObj(Index).SoundPowerLevel = 160
+            MessageManager.Clear()
+            CheckSoundPowerLevel()
+            Assert.That(MessageManager.GetAllMessages(), Has.Some.Contains(JctObj(Index).NumberAndName(True, 1, False)))
+        Finally
+            ComponentData.JctOutputParams(69).DisplayStatus = Shown
+            MessageManager.Clear()
+        End Try
+    End Sub
+
 End Class
