@@ -100,7 +100,7 @@ Partial Module Workspace_Mod
         'Select first item in the list
         If SystemData.NumberOfProjectFluids > 0 And Combo.RENVEVIAList.Count > 0 Then
             ' Other database sources leave the list empty, and nothing is selected.
-            Combo.SelectedItem = 0
+            Combo.SelectedIndex = 0
         End If
 
     End Sub

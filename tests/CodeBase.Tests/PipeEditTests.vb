@@ -145,4 +145,30 @@ Public Class PipeEditTests
         Assert.That(MaxPipeIndex, [Is].EqualTo(1))
     End Sub
 
+    ' Issue 25 (6): in a model with a fluid, an assigned-pressure junction given pressure,
+    ' temperature and elevation in its window takes the model's fluid and is defined, so Database >
+    ' Add to Library no longer refuses it for lacking required data.
+    <Test>
+    Public Sub AssignedPressureJunctionWithItsDataIsDefined()
+        BuildOnePipeModel()
+        ' The model's one fluid, as the Analysis Setup fluid panel leaves it.
+        With ComponentData.SystemData
+            ReDim .ProjectFluid(1) : .ProjectFluid(1) = New Fluid With {.FluidName = "Air"} : .NumberOfProjectFluids = 1
+        End With
+        Dim Cancel As Boolean
+        FORMWorkspace.WorkspaceJctIndex = 1
+        Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+            Function(F)
+                Dim A = TryCast(F, AssignedPressure_Form)
+                If A Is Nothing Then Return False
+                A.CMB_PressureUnits.RENVEVIAListSetSelectedItem("psia", False) : A.TXT_Pressure.Text = "50"
+                A.CMB_TemperatureUnits.RENVEVIAListSetSelectedItem("deg. F", False) : A.TXT_Temperature.Text = "70"
+                A.CMB_ElevationUnits.RENVEVIAListSetSelectedItem("feet", False) : A.TXT_Elevation.Text = "0"
+                A.BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(JctObj(1).Defined, [Is].True)
+    End Sub
+
 End Class
