@@ -130,10 +130,7 @@ Friend Enum HeatTypeConstants
     Enthalpy = 1
 End Enum
 
-''' <summary>
-''' Kind of object a workspace layer row holds: objtypesEnum's numbers, as the layer rows are
-''' written (Workspace_Layers_Module.vb:133, 221).
-''' </summary>
+''' <summary>Kind of object a workspace layer row holds: objtypesEnum's 2 pipe, 1 junction (ScenarioManager.5.vb:138-186).</summary>
 Friend Enum LayerObjectTypeOptions
     Pipe = 2
     Junction = 1

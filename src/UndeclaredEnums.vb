@@ -413,24 +413,30 @@ End Enum
 
 ''' <summary>Used in CurveFit_Form.28.vb.</summary>
 Public Enum ePropID
-    Temperature
-    SolidRatio
-    Density
-    Viscosity
-    SpecificHeat
-    ThermalConductivity
-    VaporPressure
-    BulkModulus
-    EnthalpyTable
-    DensityTable
-    Temperature_SolidRatio
-    RigidityModulus
-    YieldStress
-    PowerLawFluid
-    PowerLawK
-    PowerLawN
-    HerschelBulkley_Temperature
-    PowerLaw_Temperature
+    ' Fluid.IndependentVariableType codes (variablepropertyCode), by the columns each case lists
+    ' against Fluid.InterpolatedColumn: 0 temperature and 1 solids (Newtonian), 2 solids with
+    ' rigidity and yield stress, 3 power-law K and n, 5 K, n and yield stress, 4 the remaining
+    ' temperature-based rigidity and yield stress.
+    Temperature = 0
+    SolidRatio = 1
+    Temperature_SolidRatio = 2
+    PowerLawFluid = 3
+    HerschelBulkley_Temperature = 4
+    PowerLaw_Temperature = 5
+    ' Fluid property indices (fluidPropertyTypeEnum), which the columns pass to the fluid's
+    ' curve fits (CurveFitConstant, PropertyUnits).
+    Density = 0
+    Viscosity = 1
+    SpecificHeat = 2
+    ThermalConductivity = 3
+    VaporPressure = 4
+    BulkModulus = 5
+    RigidityModulus = 6
+    YieldStress = 7
+    EnthalpyTable = 8
+    DensityTable = 9
+    PowerLawK = 10
+    PowerLawN = 11
 End Enum
 
 ''' <summary>Used in DesignRequirementMgr.vb.</summary>
@@ -1352,18 +1358,20 @@ End Enum
 
 ''' <summary>Used in Fluid_Mod.vb.</summary>
 Public Enum FluidProperty
-    CPFluidDens
-    SolidDensity
-    CPFluidVisc
-    CPFluidSpecHeat
-    CPFluidThermCond
-    SaturationPressure
-    BulkModulus
-    RigidityCoef
-    YieldStress
-    CPFluidEnth
-    SlurryKConst
-    SlurryNConst
+    ' Fluid property indices, fluidPropertyTypeEnum's numbers: GetFluidPropertyText, which tests
+    ' these, is called with fluidPropertyTypeEnum values (DBManage_Fluid_Form.vb:948-965).
+    CPFluidDens = 0
+    CPFluidVisc = 1
+    CPFluidSpecHeat = 2
+    CPFluidThermCond = 3
+    SaturationPressure = 4
+    BulkModulus = 5
+    RigidityCoef = 6
+    YieldStress = 7
+    CPFluidEnth = 8
+    SlurryKConst = 10
+    SlurryNConst = 11
+    SolidDensity = 12 ' guessed: no fluid property index; past fluidPropertyMax (11), matches none
 End Enum
 
 ''' <summary>Used in SolveMod.45.vb.</summary>
@@ -1427,8 +1435,8 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_Module.2.vb, Workspace_Layers_Module.4.vb.</summary>
 Public Enum LayerObjectTypeEnum
-    ' The layer rows hold objtypesEnum's numbers: 1 junction, 2 pipe, 4 annotation
-    ' (Workspace_Layers_Module.vb:133, 221, 301; AnnotationMgr_Form.vb:210 writes 4).
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186),
+    ' 4 annotation (AnnotationMgr_Form.vb:202-210).
     LayerObjectTypeJunction = 1
     LayerObjectTypePipe = 2
     LayerObjectTypeAnnotation = 4
@@ -1439,18 +1447,22 @@ End Enum
 
 ''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.11.vb, Insulation.vb and 4 more.</summary>
 Public Enum CurveFitTypeEnum
-    fitPolynomial
-    PointPairs
-    cfEquation
-    cfXY
-    iPolynomial5
-    RawData
-    TypeNoCurveFit
-    TypeXY
-    HighPolynomial12th
-    CurveFit_Table
-    CurveFitTypePolynomial
-    CurveFitTypeTable
+    ' Curve-fit codes as the objects store them (curvefittypeEnums): 1 polynomial and 2 X-Y data for
+    ' pumps (SolveMod.77.vb:126-132, Pump.10.vb:278), heat exchangers (HeatExchanger.3.vb:55-67)
+    ' and insulation (InsulationMaterialThermal.vb:320-382); a fluid's polynomial is -3
+    ' (SOLVMOD2.15.vb:851 tests -3 where SOLVMOD2.16.vb:21 tests HighPolynomial12th), its table 2.
+    fitPolynomial = 1
+    PointPairs = 2
+    cfEquation = 1
+    cfXY = 2
+    iPolynomial5 = 1
+    RawData = 2
+    TypeNoCurveFit = 1 ' shows the fit's constants (Pump.17.vb:119)
+    TypeXY = 2
+    HighPolynomial12th = -3
+    CurveFit_Table = 2
+    CurveFitTypePolynomial = 1
+    CurveFitTypeTable = 2
 End Enum
 
 ''' <summary>Used in CommonFiles.vb, Fluid_Mod.vb, MDI_Form.11.vb and 3 more.</summary>
@@ -1510,28 +1522,34 @@ End Enum
 
 ''' <summary>Used in EPANetFile.3.vb, Pump.6.vb, Solver3.vb.</summary>
 Public Enum PumpTypes
-    CurveTypeSetting
-    Centrifugal
-    PDPump
-    DefaultPump
-    FixedFlow
-    FixedFlowRate
-    FixedHead
-    FixedPressureRise
-    FixedPRRatio
-    typePump
-    typeCompressor
+    ' The pump's PumpType codes (SolveMod.46.vb:448-461): 0 the curve pump, 1 fixed volume flow, 2
+    ' fixed mass flow, 3 fixed head, 4 fixed pressure rise, 5 the unitless ratio, 6 the
+    ' displacement pump whose flow is volume times density.
+    CurveTypeSetting = 0
+    Centrifugal = 0
+    PDPump = 6
+    DefaultPump = 0
+    FixedFlow = 1
+    FixedFlowRate = 2
+    FixedHead = 3
+    FixedPressureRise = 4
+    FixedPRRatio = 5
+    ' Guessed: no code shows these codes (the numbers they had).
+    typePump = 9
+    typeCompressor = 10
 End Enum
 
 ''' <summary>Used in Pump.6.vb.</summary>
 Public Enum PumpControlTypes
-    ControlFlowVolume
-    ControlFlowMass
-    ControlDischargeEGL
-    ControlDischargePressureStagnation
-    ControlSuctionEGL
-    ControlSuctionPressureStagnation
-    ControlSpeed
+    ' The pump's ControlType, PumpCtrlTypeEnum's codes; no control (0) is the speed the pump runs at
+    ' (Pump.8.vb:56: type 0 with control 0 takes a speed).
+    ControlFlowVolume = 1
+    ControlFlowMass = 2
+    ControlDischargeEGL = 3
+    ControlDischargePressureStagnation = 4
+    ControlSuctionEGL = 5
+    ControlSuctionPressureStagnation = 6
+    ControlSpeed = 0
 End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb, SolveMod.86.vb.</summary>
@@ -2243,10 +2261,14 @@ Public Enum nomGeometryEnum
     nomGeomNoncylinder
 End Enum
 
-''' <summary>Used in SolveMod.48.vb.</summary>
+''' <summary>
+''' Used in SolveMod.48.vb, where a tolerance type (AS_ToleranceUC: 0 absolute, 1 relative, 2 either,
+''' 3 both) unequal to ValueInSystemUnits takes the absolute value and one unequal to NotUsed the
+''' relative value: 1 needs no absolute value, 0 no relative one.
+''' </summary>
 Public Enum eToleranceType
-    ValueInSystemUnits
-    NotUsed
+    ValueInSystemUnits = 1
+    NotUsed = 0
 End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
@@ -2926,27 +2948,32 @@ End Enum
 
 ''' <summary>Used in ControlValve_Form.3.vb, JoinManager.vb, Optimization_Mod.9.vb and 5 more.</summary>
 Public Enum specialConditionEnum
-    noflowAFT
-    ClosedPipe
-    ClosedJunction
-    DisconnectedJunction
-    Normal
-    Closed
-    Open_Renamed
-    specialConditionNone
-    specialConditionFailedClosed
-    specialConditionFailedOpen
-    specialConditionLinestart
-    specialConditionFailingPressureBoundary
-    specialConditionIgnoreRelief
-    ConditionNone
-    ConditionClosed
-    ConditionOpen
-    GSA
-    PMP_Off
-    SpecialConditionXTSPRV
-    SPECIALCOND_OPEN
-    SPECIALCOND_CLOSED
+    ' Pipe and junction SpecialCondition (and SpecialConditionSolver) codes, SpecCondEnum's: 0 none,
+    ' 1 closed, 2 open (the model data text "None"/"Closed"/"Open", Pipe_Cls.15.vb:90-96; the
+    ' pump's "Off With No Flow"/"Off With Flow Through", Pump.17.vb:45-55; the closed symbol,
+    ' Optimization_Mod.9.vb:136-251; SolveMod.78.vb: solver condition 1 is a closed period).
+    Normal = 0
+    Closed = 1
+    Open_Renamed = 2
+    ConditionNone = 0
+    ConditionClosed = 1
+    ConditionOpen = 2
+    ClosedPipe = 1
+    ClosedJunction = 1
+    SPECIALCOND_OPEN = 2
+    SPECIALCOND_CLOSED = 1
+    ' Guessed: no code shows these codes (the numbers they had).
+    noflowAFT = 0
+    DisconnectedJunction = 3
+    specialConditionNone = 7
+    specialConditionFailedClosed = 8
+    specialConditionFailedOpen = 9
+    specialConditionLinestart = 10
+    specialConditionFailingPressureBoundary = 11
+    specialConditionIgnoreRelief = 12
+    GSA = 16
+    PMP_Off = 17
+    SpecialConditionXTSPRV = 18
 End Enum
 
 ''' <summary>Used in Bend_Form.2.vb, GeneralComponent_Form_PART6.vb, Optimization_Mod.5.vb and 1 more.</summary>
@@ -3245,8 +3272,8 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum PumpCurveFitTypeEnum
-    Coefficients
-    XYData
+    Coefficients = 1 ' pump curve fits: 1 polynomial, 2 X-Y data (SolveMod.77.vb:126-132)
+    XYData = 2
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -3289,8 +3316,9 @@ End Enum
 
 ''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
 Public Enum ObjectLayerLibrary
-    LayOBJ_Pipe
-    LayOBJ_Junction
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186).
+    LayOBJ_Pipe = 2
+    LayOBJ_Junction = 1
 End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
@@ -3423,17 +3451,21 @@ Public Enum AFTOutput
     AFT_YES
 End Enum
 
-''' <summary>Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb.</summary>
+''' <summary>
+''' Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb. The pipe Geometry codes of GeometryText (Pipe_Mod.vb) and
+''' PipeGeomEnum: 0 cylindrical pipe, 1 annulus (bore from two dimensions), 2 noncylindrical (area and
+''' perimeter), 3 helical tube (coil), 4 rectangular duct.
+''' </summary>
 Public Enum pipeGeometries
-    Cylinder
-    Coil
-    Rectangle
-    Open_Rectangular
-    Closed_Rectangular
-    cylindrical
-    Rectangular
-    noncylindrical
-    Annular
+    Cylinder = 0
+    Coil = 3
+    Rectangle = 1
+    Open_Rectangular = 2
+    Closed_Rectangular = 4
+    cylindrical = 0
+    Rectangular = 4
+    noncylindrical = 2
+    Annular = 1
 End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
@@ -3498,11 +3530,13 @@ End Enum
 
 ''' <summary>Used in PrimaryWindowTools.vb.</summary>
 Public Enum WindowNameEnum
-    Workspace
-    Input
-    Output
-    PlotTab
-    Visual
+    ' The primary windows as PrimaryWindowEnum and the layout lines number them (FileIO_Mod.6.vb:405-418:
+    ' 1 WS, 2 MD, 3 OP, 4 GR, 5 VR).
+    Workspace = 1
+    Input = 2
+    Output = 3
+    PlotTab = 4
+    Visual = 5
 End Enum
 
 ''' <summary>Used in Venturi_Form.6.vb.</summary>
@@ -4013,9 +4047,13 @@ Public Enum TransientEventCodes
     MultiConditionCode
 End Enum
 
-''' <summary>Used in ComponentData.11.vb.</summary>
+''' <summary>
+''' Used in ComponentData.11.vb. The tolerance types of the tolerance panel (AS_ToleranceUC): 0 absolute,
+''' 1 relative, 2 either, 3 both. The defaults that use this member give only relative tolerances,
+''' which the panel's and ToleranceStatus's checks accept for type 1 alone.
+''' </summary>
 Public Enum ToleranceCriteriaEnum
-    Absolute
+    Absolute = 1
 End Enum
 
 ''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
@@ -4230,12 +4268,16 @@ Public Enum JuncObj
     CJE_ControlValve
 End Enum
 
-''' <summary>Used in SOLVE.Mod.vb.</summary>
+''' <summary>
+''' Used in SOLVE.Mod.vb, compared with a junction's ModelStatus, which is 0 when open and 1 to 5 or 11
+''' otherwise (SolveMod.47.vb, SolveMod.46.vb, SolveMod.63.vb); no code stores these statuses, so they
+''' are numbered after 11 (and IOFlowModule.Mod_StatEnum's 12 and 13) to match none.
+''' </summary>
 Public Enum JctModelStatus
-    jctMdlStsSourceFlow
-    jctMdlStsSingleSupply
-    jctMdlStsSingleDemand
-    jctMdlStsTank
+    jctMdlStsSourceFlow = 14
+    jctMdlStsSingleSupply = 15
+    jctMdlStsSingleDemand = 16
+    jctMdlStsTank = 17
 End Enum
 
 ''' <summary>Used in Pipe_Form.4.vb.</summary>
@@ -4393,18 +4435,23 @@ End Enum
 
 ''' <summary>Used in AFTGraphFunctions.2.vb, Optimization_Mod.18.vb, Pump.17.vb and 2 more.</summary>
 Public Enum controlTypeEnum
-    IfAbove
-    IfBelow
-    Always
-    ctCONTROL_SPEED
-    ctCONTROL_DISCHARGE_HEAD
-    ctCONTROL_FLOW
-    ctNONE
-    ctCONTROL_MASS_FLOW
-    ctCONTROL_DISCHARGE_PRESS
-    ctCONTROL_SUCTION_PRESS
+    ' The pump's ControlIfExceeded, PumpExceedCtrlEnum's codes (0 always, 1 above, 2 below).
+    IfAbove = 1
+    IfBelow = 2
+    Always = 0
+    ' The pump's ControlType, PumpCtrlTypeEnum's codes (0 none, 1 volume flow, 2 mass flow,
+    ' 3 discharge head, 4 discharge pressure, 6 suction pressure); the control for volume flow
+    ' (SOLVMOD2.10.vb:545) is 1.
+    ctNONE = 0
+    ctCONTROL_FLOW = 1
+    ctCONTROL_MASS_FLOW = 2
+    ctCONTROL_DISCHARGE_HEAD = 3
+    ctCONTROL_DISCHARGE_PRESS = 4
+    ctCONTROL_SUCTION_PRESS = 6
+    FlowControl = 1
+    ' Guessed from here on: no code shows these codes (numbered past PumpCtrlTypeEnum's 7).
+    ctCONTROL_SPEED = 8
     TYPE_CURVE_PAIR
-    FlowControl
     CentrifugalFlowControl
     ControlCurve
     PressureRatio
@@ -4673,8 +4720,10 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.27.vb.</summary>
 Public Enum UnitsMassMoleFractionsEnum
-    langMoleFraction
-    langMassFraction
+    ' ConcentrationBasisEnum's 1 mass, 2 mole: mole input is switched with MixType 2, which
+    ' multiplies by the molecular weights as langMoleFraction does (SOLVMOD2.27.vb:65-101).
+    langMoleFraction = 2
+    langMassFraction = 1
 End Enum
 
 ''' <summary>Used in Output_Mod.3.vb.</summary>
@@ -5080,10 +5129,10 @@ Public Enum CurveFitmodeEnum
     CurveFitCurve
 End Enum
 
-''' <summary>Used in SOLVMOD2.24.vb.</summary>
+''' <summary>Used in SOLVMOD2.24.vb, compared with Fluid.ViscosityCurveFitType: the fit codes of Fluid.vb, -3 polynomial and 2 x-y table (raw data, where viscosity is data column 2 and specific heat 3, as CP_Arrow reads).</summary>
 Public Enum CurveFitEquationType
-    Eml_Eqn
-    LogLog
+    Eml_Eqn = -3
+    LogLog = 2
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.11.vb.</summary>
@@ -5647,10 +5696,10 @@ Public Enum PropStatusEnum
     defstatinvalid
 End Enum
 
-''' <summary>Used in SolveMod.15.vb.</summary>
+''' <summary>Used in SolveMod.15.vb, compared with Fluid.FluidType, where 2 and 3 are the Chempak fluid types (issue 24, item 1; Fluid.ParseData: 2 To 3 premix and parametric).</summary>
 Public Enum ProgType
-    ChilledWater
-    Glycol
+    ChilledWater = 2
+    Glycol = 3
 End Enum
 
 ''' <summary>Used in GraphData_Form.32.vb.</summary>
@@ -5752,8 +5801,8 @@ End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
 Public Enum MixtureFractionUnits
-    MixtureMassFraction
-    MixtureMoleFraction
+    MixtureMassFraction = 1 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
+    MixtureMoleFraction = 2
 End Enum
 
 ''' <summary>Used in EPANetFile.3.vb.</summary>
@@ -5902,10 +5951,10 @@ Public Enum ExitTypeEnum
     pressureExit
 End Enum
 
-''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more.</summary>
+''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more. Each member's name ends in its number.</summary>
 Public Enum ErrorCode
-    REFPROP_Fluid_Files_Not_Found_5
-    REFPROP_Cannot_Be_Used_304
+    REFPROP_Fluid_Files_Not_Found_5 = 5
+    REFPROP_Cannot_Be_Used_304 = 304
 End Enum
 
 ''' <summary>Used in Pipe_Form.17.vb.</summary>
@@ -7126,9 +7175,9 @@ Public Enum ImpellerTypeEnum
     ImpellerRatio
 End Enum
 
-''' <summary>Used in Junction_Mod.8.vb.</summary>
+''' <summary>Used in Junction_Mod.8.vb. A junction's default icon size is -1 (JunctionCommon.10.vb, GlobalEdit_JctCommon_Form, Workspace_Mod.15.vb).</summary>
 Public Enum ImageSizeEnum
-    isizeUndefined
+    isizeUndefined = -1
 End Enum
 
 ''' <summary>Used in SolveMod.73.vb.</summary>
@@ -7168,12 +7217,12 @@ End Enum
 
 ''' <summary>Used in RefProp.vb.</summary>
 Public Enum FractionUnits
-    Mole_Mole_3
+    Mole_Mole_3 = 2 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
 End Enum
 
 ''' <summary>Used in ComponentData.11.vb, RefProp.vb.</summary>
 Public Enum FractionType
-    Percent
+    Percent = 2 ' a new model's FractionUnitsType: "2 = mole based (default)" (FluidPropertiesData.vb:679-681)
 End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
