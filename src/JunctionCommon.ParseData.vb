@@ -234,16 +234,50 @@ Partial Friend Class JunctionCommon
 
     ''' <summary>
     ''' Makes this object the given junction type, so that a junction line of that type can be
-    ''' read into it. The type is created anew when Reinitialize is set or the type differs.
+    ''' read into it. The type is created anew when Reinitialize is set or the object holds none of
+    ''' that type; the object that holds every type (AllJctTypeObj) keeps its members and selects
+    ''' the one of that type, as LoadMDHeader does, so BuildMDParams reads its selected parameters.
     ''' Returns True when the object now holds that type.
     ''' </summary>
     Public Function SetInternalToJctType(ByVal NewJctType As Integer, Optional ByVal Reinitialize As Boolean = False) As Integer
         If EXE_Mode Then On Error Resume Next
-        If Reinitialize Or mvarInternalType Is Nothing Or JctType <> NewJctType Then
+        Dim Held As Object = TypeMember(NewJctType)
+        If Not Reinitialize AndAlso Held IsNot Nothing Then
+            mvarInternalType = Held
+            JctType = NewJctType
+        ElseIf Reinitialize Or mvarInternalType Is Nothing Or JctType <> NewJctType Then
             InitializeJctType(NewJctType)
         End If
         If mvarInternalType IsNot Nothing And JctType = NewJctType Then Return -1
         Return 0
+    End Function
+
+    ''' <summary>The member this object holds for a junction type, or Nothing.</summary>
+    Private Function TypeMember(ByVal LocalJctType As Integer) As Object
+        Select Case LocalJctType
+            Case JunctionTypeEnum.AREA_CHANGE : Return mvarAreaChange
+            Case JunctionTypeEnum.BRANCH : Return mvarBranch
+            Case JunctionTypeEnum.CHECK_VALVE : Return mvarCheckValve
+            Case JunctionTypeEnum.CONTROL_VALVE : Return mvarControlValve
+            Case JunctionTypeEnum.DEAD_END : Return mvarDeadEnd
+            Case JunctionTypeEnum.ELBOW : Return mvarElbow
+            Case JunctionTypeEnum.FLOW_KNOWN : Return mvarFlowKnown
+            Case JunctionTypeEnum.GENCOMP : Return mvarGenComp
+            Case JunctionTypeEnum.HEAT_EXCH : Return mvarHeatExch
+            Case JunctionTypeEnum.ORIFICE : Return mvarOrifice
+            Case JunctionTypeEnum.PRESSURE_KNOWN : Return mvarPressureKnown
+            Case JunctionTypeEnum.PUMP : Return mvarPump
+            Case JunctionTypeEnum.RELIEF_VALVE : Return mvarReliefValve
+            Case JunctionTypeEnum.SCREEN_LOSS : Return mvarScreen
+            Case JunctionTypeEnum.SEPARATOR_JCT : Return mvarSeparator
+            Case JunctionTypeEnum.SPRAY : Return mvarSpray
+            Case JunctionTypeEnum.TANK : Return mvarTank
+            Case JunctionTypeEnum.TEE_AND_WYE : Return mvarTeeWye
+            Case JunctionTypeEnum.THREE_WAY_VALVE : Return mvarThreeWayValve
+            Case JunctionTypeEnum.VALVE : Return mvarValve
+            Case JunctionTypeEnum.VENTURI : Return mvarVenturi
+        End Select
+        Return Nothing
     End Function
 
     ''' <summary>
