@@ -3748,11 +3748,13 @@ End Enum
 Public Enum FluidType
     bayerSolutionOrMEC = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.5.vb:115)
     AFTFluid = 1 ' a new Fluid's type (Fluid.vb:1518), which DBManage_Fluid_Form.vb:94 takes on
+    ' SOLVMOD2.4.vb's pure-fluid case (one pure fluid, the project fluid 1 its property arrays
+    ' read) must take a standard-library fluid: SingleFluid is type 1.
+    SingleFluid = 1
     ' Guessed from here on: no code shows which fluid types these are.
     LatestREFPROP
     REFPROP
-    SingleFluid
-    MixedFluid
+    MixedFluid = 5
     RealFluid
     MixtureFraction
     FlowAssurance
