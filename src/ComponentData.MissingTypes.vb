@@ -182,7 +182,9 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in SolutionProgress_Form.vb.</summary>
     Public Enum outputTypeStyle
-        PRINTOUTPUT
+        ' OutputToPrinter/OutputToFile hold a check box's state (OutputControl_Form.11.vb; 1 in
+        ' SolveMod.42.vb:1087).
+        PRINTOUTPUT = 1
     End Enum
     ''' <summary>Used in CheckValve_Form.8.vb.</summary>
     Public Enum overwriteCode

@@ -501,11 +501,11 @@ Partial Module GlobalDeclarations
     Public Enum ParamType
         ParamTypeTime
     End Enum
-    ''' <summary>Used in SOLVMOD2.31.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.31.vb as PreferredUnits and GetCustomDisplayUnit indexes: unit families (Units_Mod.9.vb: 6 Pressure, 24 Time, 25 Heat Rate).</summary>
     Public Enum ParmIndexEnum
-        parmHEATRATE
-        parmTIME_FOR_RPT
-        parmPRESSURE
+        parmHEATRATE = 25
+        parmTIME_FOR_RPT = 24
+        parmPRESSURE = 6
     End Enum
     ''' <summary>Used in RefProp.vb.</summary>
     Public Enum PathTypes

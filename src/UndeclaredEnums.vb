@@ -3446,9 +3446,9 @@ Public Enum AccuracyEnum
     High
 End Enum
 
-''' <summary>Used in SolveMod.38.vb.</summary>
+''' <summary>Used in SolveMod.38.vb, compared with OutputToPrinter/OutputToFile, which hold a check box's state (OutputControl_Form.11.vb; 1 in SolveMod.42.vb:1087).</summary>
 Public Enum AFTOutput
-    AFT_YES
+    AFT_YES = 1
 End Enum
 
 ''' <summary>
@@ -3752,7 +3752,7 @@ Public Enum FluidType
     ' read) must take a standard-library fluid: SingleFluid is type 1.
     SingleFluid = 1
     ' Guessed from here on: no code shows which fluid types these are.
-    LatestREFPROP
+    LatestREFPROP = 2
     REFPROP
     MixedFluid = 5
     RealFluid
