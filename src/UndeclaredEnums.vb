@@ -4950,7 +4950,9 @@ End Enum
 
 ''' <summary>Used in Units_Mod.vb.</summary>
 Public Enum ObjectStatusEnum
-    statusActive
+    ' Compared with the unit data's FamilyStatus and UnitType().Status (Units_Mod.vb:233, 514,
+    ' 518), which hold Units_Mod.14.vb's unitstatusEnum.
+    statusActive = unitstatusEnum.unitstatusActive
 End Enum
 
 ''' <summary>Used in JunctionCommon.10.vb, JunctionCommon.5.vb, ModelData_Mod.6.vb and 2 more.</summary>
