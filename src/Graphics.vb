@@ -239,9 +239,10 @@ Partial Module Graphics
 
         If EXE_Mode Then On Error Resume Next
 
-        ' The array size follows the enum length, so a new profile quantity needs both an enum
-        ' value and a matching entry below.
-        NumPipeProfileParameters = System.Enum.GetValues(GetType(GlobalDeclarations.GraphProfileEnum)).Length
+        ' The array size follows the enum's profile quantities (0 to GraphProfileGrashoffNumberExt),
+        ' so a new profile quantity needs both an enum value and a matching entry below. The axial
+        ' distance names numbered after them are no profile quantity and have no entry.
+        NumPipeProfileParameters = GlobalDeclarations.GraphProfileEnum.GraphProfileGrashoffNumberExt + 1
 
         Dim EXEName As String = ""
         If GetAppNumber(EXEName) = ProgramIdentifier.Norlatra Then
