@@ -2261,10 +2261,14 @@ Public Enum nomGeometryEnum
     nomGeomNoncylinder
 End Enum
 
-''' <summary>Used in SolveMod.48.vb.</summary>
+''' <summary>
+''' Used in SolveMod.48.vb, where a tolerance type (AS_ToleranceUC: 0 absolute, 1 relative, 2 either,
+''' 3 both) unequal to ValueInSystemUnits takes the absolute value and one unequal to NotUsed the
+''' relative value: 1 needs no absolute value, 0 no relative one.
+''' </summary>
 Public Enum eToleranceType
-    ValueInSystemUnits
-    NotUsed
+    ValueInSystemUnits = 1
+    NotUsed = 0
 End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
@@ -3447,17 +3451,21 @@ Public Enum AFTOutput
     AFT_YES
 End Enum
 
-''' <summary>Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb.</summary>
+''' <summary>
+''' Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb. The pipe Geometry codes of GeometryText (Pipe_Mod.vb) and
+''' PipeGeomEnum: 0 cylindrical pipe, 1 annulus (bore from two dimensions), 2 noncylindrical (area and
+''' perimeter), 3 helical tube (coil), 4 rectangular duct.
+''' </summary>
 Public Enum pipeGeometries
-    Cylinder
-    Coil
-    Rectangle
-    Open_Rectangular
-    Closed_Rectangular
-    cylindrical
-    Rectangular
-    noncylindrical
-    Annular
+    Cylinder = 0
+    Coil = 3
+    Rectangle = 1
+    Open_Rectangular = 2
+    Closed_Rectangular = 4
+    cylindrical = 0
+    Rectangular = 4
+    noncylindrical = 2
+    Annular = 1
 End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
@@ -4039,9 +4047,13 @@ Public Enum TransientEventCodes
     MultiConditionCode
 End Enum
 
-''' <summary>Used in ComponentData.11.vb.</summary>
+''' <summary>
+''' Used in ComponentData.11.vb. The tolerance types of the tolerance panel (AS_ToleranceUC): 0 absolute,
+''' 1 relative, 2 either, 3 both. The defaults that use this member give only relative tolerances,
+''' which the panel's and ToleranceStatus's checks accept for type 1 alone.
+''' </summary>
 Public Enum ToleranceCriteriaEnum
-    Absolute
+    Absolute = 1
 End Enum
 
 ''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
@@ -4256,12 +4268,16 @@ Public Enum JuncObj
     CJE_ControlValve
 End Enum
 
-''' <summary>Used in SOLVE.Mod.vb.</summary>
+''' <summary>
+''' Used in SOLVE.Mod.vb, compared with a junction's ModelStatus, which is 0 when open and 1 to 5 or 11
+''' otherwise (SolveMod.47.vb, SolveMod.46.vb, SolveMod.63.vb); no code stores these statuses, so they
+''' are numbered after 11 (and IOFlowModule.Mod_StatEnum's 12 and 13) to match none.
+''' </summary>
 Public Enum JctModelStatus
-    jctMdlStsSourceFlow
-    jctMdlStsSingleSupply
-    jctMdlStsSingleDemand
-    jctMdlStsTank
+    jctMdlStsSourceFlow = 14
+    jctMdlStsSingleSupply = 15
+    jctMdlStsSingleDemand = 16
+    jctMdlStsTank = 17
 End Enum
 
 ''' <summary>Used in Pipe_Form.4.vb.</summary>
@@ -5115,10 +5131,10 @@ Public Enum CurveFitmodeEnum
     CurveFitCurve
 End Enum
 
-''' <summary>Used in SOLVMOD2.24.vb.</summary>
+''' <summary>Used in SOLVMOD2.24.vb, compared with Fluid.ViscosityCurveFitType: the fit codes of Fluid.vb, -3 polynomial and 2 x-y table (raw data, where viscosity is data column 2 and specific heat 3, as CP_Arrow reads).</summary>
 Public Enum CurveFitEquationType
-    Eml_Eqn
-    LogLog
+    Eml_Eqn = -3
+    LogLog = 2
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.11.vb.</summary>
@@ -5682,10 +5698,10 @@ Public Enum PropStatusEnum
     defstatinvalid
 End Enum
 
-''' <summary>Used in SolveMod.15.vb.</summary>
+''' <summary>Used in SolveMod.15.vb, compared with Fluid.FluidType, where 2 and 3 are the Chempak fluid types (issue 24, item 1; Fluid.ParseData: 2 To 3 premix and parametric).</summary>
 Public Enum ProgType
-    ChilledWater
-    Glycol
+    ChilledWater = 2
+    Glycol = 3
 End Enum
 
 ''' <summary>Used in GraphData_Form.32.vb.</summary>
@@ -5937,10 +5953,10 @@ Public Enum ExitTypeEnum
     pressureExit
 End Enum
 
-''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more.</summary>
+''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more. Each member's name ends in its number.</summary>
 Public Enum ErrorCode
-    REFPROP_Fluid_Files_Not_Found_5
-    REFPROP_Cannot_Be_Used_304
+    REFPROP_Fluid_Files_Not_Found_5 = 5
+    REFPROP_Cannot_Be_Used_304 = 304
 End Enum
 
 ''' <summary>Used in Pipe_Form.17.vb.</summary>
@@ -7161,9 +7177,9 @@ Public Enum ImpellerTypeEnum
     ImpellerRatio
 End Enum
 
-''' <summary>Used in Junction_Mod.8.vb.</summary>
+''' <summary>Used in Junction_Mod.8.vb. A junction's default icon size is -1 (JunctionCommon.10.vb, GlobalEdit_JctCommon_Form, Workspace_Mod.15.vb).</summary>
 Public Enum ImageSizeEnum
-    isizeUndefined
+    isizeUndefined = -1
 End Enum
 
 ''' <summary>Used in SolveMod.73.vb.</summary>
