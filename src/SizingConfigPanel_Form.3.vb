@@ -40,9 +40,9 @@ Partial Class SizingConfigPanel_Form
             Case sizingpanelButtonsEnum.sizingpanelDependentDesignCases : Page = New SizingDependentDesignCase_UC
             Case Else : Page = New SizingSummary_UC
         End Select
-        Do While SplitContainerControl1.Panel1.Controls.Count > 0
-            SplitContainerControl1.Panel1.Controls(0).Dispose()
-        Loop
+        For Each Shown As UserControl In SplitContainerControl1.Panel1.Controls.OfType(Of UserControl).ToList()
+            Shown.Dispose()
+        Next
         Page.Dock = DockStyle.Fill
         SplitContainerControl1.Panel1.Controls.Add(Page)
         FillDescriptionText(CurrentButton)

@@ -36,7 +36,7 @@ Public Class SizingTests
 
     ' The page the sizing window shows now.
     Private Shared Function ShownPage() As Control
-        Return FORMSizingPanel.SplitContainerControl1.Panel1.Controls.Cast(Of Control).SingleOrDefault()
+        Return FORMSizingPanel.SplitContainerControl1.Panel1.Controls.OfType(Of UserControl).SingleOrDefault()
     End Function
 
     ' Clicks a step button of the sizing window's strip, as the mouse does.

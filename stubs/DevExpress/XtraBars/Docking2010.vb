@@ -1077,9 +1077,10 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                                         RaiseEvent TabMouseActivating(Me, ce)
                                         e.Cancel = ce.Cancel
                                     End Sub
-            AddHandler t.Selected, Sub(s, e)
-                                       If e.TabPage IsNot Nothing Then SetActive(TryCast(e.TabPage.Tag, BaseDocument))
-                                   End Sub
+            ' A document is activated once its page shows: Mono raises Selected before it shows the page.
+            AddHandler t.SelectedIndexChanged, Sub(s, e)
+                                                   If t.SelectedTab IsNot Nothing Then SetActive(TryCast(t.SelectedTab.Tag, BaseDocument))
+                                               End Sub
             AddHandler t.Enter, Sub(s, e)
                                     If t.SelectedTab IsNot Nothing Then SetActive(TryCast(t.SelectedTab.Tag, BaseDocument))
                                 End Sub
