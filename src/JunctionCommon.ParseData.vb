@@ -235,11 +235,14 @@ Partial Friend Class JunctionCommon
     ''' <summary>
     ''' Makes this object the given junction type, so that a junction line of that type can be
     ''' read into it. The type is created anew when Reinitialize is set or the type differs.
+    ''' The object of all junction types (AllJctTypeObj, which the program asks about any type
+    ''' afterwards) keeps its other types: only the type asked for is created anew.
     ''' Returns True when the object now holds that type.
     ''' </summary>
     Public Function SetInternalToJctType(ByVal NewJctType As Integer, Optional ByVal Reinitialize As Boolean = False) As Integer
         If EXE_Mode Then On Error Resume Next
         If Reinitialize Or mvarInternalType Is Nothing Or JctType <> NewJctType Then
+            If Me Is AllJctTypeObj Then JctType = JunctionTypeEnum.None
             InitializeJctType(NewJctType)
         End If
         If mvarInternalType IsNot Nothing And JctType = NewJctType Then Return -1
