@@ -160,7 +160,7 @@ Public Class DatabaseTests
         FileNew()
     End Sub
 
-    ' I2: a branch with an imposed flow, added to the local user library (Database > Add Junction
+    ' I2: a branch with an imposed flow and its temperature, added to the local user library (Database > Add Junction
     ' to Library), is offered again after Database > Reinitialize Libraries in another branch's
     ' window, where picking it gives that branch the same flow.
     <Test>
@@ -176,6 +176,8 @@ Public Class DatabaseTests
                 .BoundaryFlowType = 1 ' mass flow (Branch.vb:156)
                 .BoundaryFlow = 5
                 .BoundaryFlowUnits = "lbm/sec"
+                .BoundaryTemperature = 70
+                .BoundaryTemperatureUnits = "deg. F"
             End With
             SelectObjectGraphics(1)
             Dim Libraries As List(Of String) = Nothing
