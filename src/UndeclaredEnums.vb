@@ -1667,10 +1667,10 @@ End Enum
 
 ''' <summary>Used in CostItem.vb.</summary>
 Public Enum optobjRefersToTypeEnum
-    optTargetObjCost
-    optTargetPipeMaterial
-    optTargetArc
-    optTargetCustomKBase
+    optTargetObjCost = 0 ' Guessed
+    optTargetPipeMaterial = 2 ' a pipe material's cost item, its reference in the name (CostItem.vb:769-786)
+    optTargetArc = 9 ' Guessed: no code shows it; off 2, the pipe material
+    optTargetCustomKBase = 3 ' Guessed
 End Enum
 
 ''' <summary>Used in AssignedFlow.vb, RENVEVIAGraphFunctions.3.vb, SOLVMOD2.vb.</summary>
@@ -1848,8 +1848,8 @@ End Enum
 
 ''' <summary>Used in Spray.9.vb.</summary>
 Public Enum ScenarioActionTypes
-    Compare
-    Save
+    Compare = 3 ' ActionType: 1 add set, 2 update, 3 compare, 4 delete (CommonStrings.vb:863); the data origin is set
+    Save = 4 ' on 4 as Bend.vb:2856 does
 End Enum
 
 ''' <summary>Used in Pipe_Form.9.vb.</summary>
@@ -1878,9 +1878,9 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
 Public Enum GSCGoalOperator
-    eEqual
-    eGreaterThanOrEqual
-    eLessThanOrEqual
+    eEqual = 2 ' the goal operators as the goal seek page writes them: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342)
+    eGreaterThanOrEqual = 1
+    eLessThanOrEqual = 3
 End Enum
 
 ''' <summary>Used in SolveMod.91.vb.</summary>
@@ -4110,10 +4110,10 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
 Public Enum RestraintEnum
-    rztRockGrout
-    rztRockFC
-    rztRockMat
-    rztBuriedWaveCheckConcrete
+    rztRockGrout = 7 ' the three rock restraints, 7-9, that take a rock rigidity (Pipe_Cls.11.vb:883)
+    rztRockFC = 8
+    rztRockMat = 9
+    rztBuriedWaveCheckConcrete = 10 ' the buried restraint with a wave speed increase (Pipe_Cls.11.vb:896)
 End Enum
 
 ''' <summary>Used in SolveMod.78.vb.</summary>
@@ -4710,7 +4710,7 @@ End Enum
 
 ''' <summary>Used in Bend_Form.5.vb.</summary>
 Public Enum darby3KLossTypeEnum
-    darby3KUser_Ktot
+    darby3KUser_Ktot = 16 ' the user 3-K of a bend (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser; Bend_Form.4.vb:293)
 End Enum
 
 ''' <summary>Used in CheckValve.vb.</summary>
@@ -5656,8 +5656,8 @@ End Enum
 
 ''' <summary>Used in DBCreate_Cost_Form.13.vb.</summary>
 Public Enum RefersToTypeEnum
-    toPipeMatlSpec
-    toJunction
+    toPipeMatlSpec = 2 ' a cost group's RefersToType: 1 junction, 2 pipe material (CostMgr.vb:1170-1198)
+    toJunction = 1
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
