@@ -37,7 +37,7 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in Bend.vb.
     Friend Const roughnessTypeScaleOnly As Integer = 3 ' not a guess: Hazen-Williams, the roughness type whose C the fitting tables take (Valve_Cls_A.vb, Valve.10.vb)
-    Friend Const elbowlosstype3KDarbySpecify As Integer = 1
+    Friend Const elbowlosstype3KDarbySpecify As Integer = 16 ' the elbow's user 3-K (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser)
 
     ' First used in AssignedPressure.vb.
     Friend Const GSC_PRESSURE As Integer = 0
@@ -99,9 +99,10 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in Workspace_Mod.10.vb.
     Friend Const AllwaysSearchByIndex As Integer = 0
 
-    ' First used in CommonStrings.vb.
-    Friend Const EnumAddS_Action As Integer = 0
-    Friend Const EnumDeleteS_Action As Integer = 1
+    ' First used in CommonStrings.vb. ActionType: 1 add set, 2 update, 3 compare, 4 delete
+    ' (CommonStrings.vb:863); the data origin is set on delete, 4, as Bend.vb:2856 does.
+    Friend Const EnumAddS_Action As Integer = 1
+    Friend Const EnumDeleteS_Action As Integer = 4
     Friend Const EnumUpdateS_Action As Integer = 2
     Friend Const EnumCompareS_Action As Integer = 3
 
@@ -120,11 +121,13 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const DBEnergyFromModel As Integer = 5
     Friend Const DBJctCosts As Integer = 6
 
-    ' First used in ControlValve.9.vb.
+    ' First used in ControlValve.9.vb. The control valve's LossType (ControlValve.2.vb:105-123):
+    ' 0 Cv and 7 Kv with a full-open xT (a Kv rate is converted to Cv, ControlValve.9.vb:603),
+    ' 1 K without one; its ValveType PRV is 0 (ControlValve_Form.9.vb:243-252).
     Friend Const lossconstK As Integer = 0
-    Friend Const pvTPRV As Integer = 1
-    Friend Const lossconstKV As Integer = 2
-    Friend Const lossconstKVF As Integer = 3
+    Friend Const pvTPRV As Integer = 0
+    Friend Const lossconstKV As Integer = 7
+    Friend Const lossconstKVF As Integer = 1
     Friend Const eventScenarioNodeInput As Integer = 4
     Friend Const operatorNoneDefined As Integer = 5
     Friend Const eventGlobalMultiCondition As Integer = 6

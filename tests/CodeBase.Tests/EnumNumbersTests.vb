@@ -233,4 +233,22 @@ Public Class EnumNumbersTests
         End Try
     End Sub
 
+    ' A scenario's junction line, rebuilt with no parent as an older model file's scenario is
+    ' (Scenario.11.vb: BuildJctScenarioData with ActionType 4, delete), keeps its own data: the
+    ' ActionType codes 1 add, 2 update, 3 compare, 4 delete of CommonStrings.CompareDataString.
+    <Test>
+    Public Sub ScenarioJunctionLineRebuiltWithoutParentKeepsItsData()
+        StartBehindLicenceCheck()
+        Dim Jct As New JunctionCommon
+        Jct.InitializeJctType(JunctionTypeEnum.BRANCH)
+        Jct.Name = "Jct seven"
+        Jct.Elevation = 12.5F
+        Dim Line As String = CStr(Jct.BuildData())
+        Dim Rebuilt As String = ComponentData.ScenarioMgr.BuildJctScenarioData(4, "", Line, "")
+        Dim Read As New JunctionCommon
+        Read.ParseData(Rebuilt)
+        Assert.That(Read.Name, [Is].EqualTo("Jct seven"))
+        Assert.That(Read.Elevation, [Is].EqualTo(12.5F))
+    End Sub
+
 End Class
