@@ -516,33 +516,37 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const RANGE_ZERO As Integer = 0
     Friend Const RANGE_LOW As Integer = 1
 
-    ' First used in SolveMod.86.vb.
+    ' First used in SolveMod.86.vb. The jtyp* constants are compared with JctType beside
+    ' JunctionTypeEnum's members: those naming a junction type take its number. The special
+    ' conditions are SpecCondEnum's (0 none, 1 closed, 3/4 side 1/2 closed); the curve pump's
+    ' PumpType is 0 (PumpTypeEnum.PumpTypeCurve), the compressor's 6 (design volume flow times
+    ' density, as SolveMod.46.vb:459 takes type 6).
     Friend Const specConSolverDesignVariable As Integer = 0
     Friend Const specConClosedBranch As Integer = 1
-    Friend Const jtypHGL As Integer = 2
-    Friend Const jtypEGL As Integer = 3
-    Friend Const jtypBPV As Integer = 4
-    Friend Const jtypRegen As Integer = 5
-    Friend Const jtypVenturi As Integer = 6
-    Friend Const jtypScreen As Integer = 7
-    Friend Const jtypHeatExch As Integer = 8
-    Friend Const jtypPump As Integer = 9
-    Friend Const PumpTypeCentrifugal As Integer = 10
-    Friend Const specConPumpStalled As Integer = 11
-    Friend Const PumpTypeCompressor As Integer = 12
-    Friend Const PumpTypePositiveDisp As Integer = 13
-    Friend Const jtypMOV As Integer = 14
-    Friend Const jtypXXX As Integer = 15
-    Friend Const jtypGenComp As Integer = 16
-    Friend Const jtypReliefValve As Integer = 17
-    Friend Const jtypMultiJct As Integer = 18
-    Friend Const jtypMultiPath As Integer = 19
-    Friend Const jtypRCV_FV As Integer = 20
-    Friend Const jtypCustomComp As Integer = 21
-    Friend Const jtypSurgeTank As Integer = 22
-    Friend Const jtypThreeWayValve As Integer = 23
-    Friend Const specConThreeWayValveClose1 As Integer = 24
-    Friend Const specConThreeWayValveClose2 As Integer = 25
+    Friend Const jtypHGL As Integer = 60 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypEGL As Integer = 61 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypBPV As Integer = 62 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypRegen As Integer = 63 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypVenturi As Integer = 13
+    Friend Const jtypScreen As Integer = 14
+    Friend Const jtypHeatExch As Integer = 15
+    Friend Const jtypPump As Integer = 17
+    Friend Const PumpTypeCentrifugal As Integer = 0
+    Friend Const specConPumpStalled As Integer = 11 ' Guessed: no special condition of this name
+    Friend Const PumpTypeCompressor As Integer = 6
+    Friend Const PumpTypePositiveDisp As Integer = 13 ' Guessed: no pump type of this name
+    Friend Const jtypMOV As Integer = 64 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypXXX As Integer = 65 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypGenComp As Integer = 20
+    Friend Const jtypReliefValve As Integer = 21
+    Friend Const jtypMultiJct As Integer = 66 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypMultiPath As Integer = 67 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypRCV_FV As Integer = 68 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypCustomComp As Integer = 69 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypSurgeTank As Integer = 24
+    Friend Const jtypThreeWayValve As Integer = 27
+    Friend Const specConThreeWayValveClose1 As Integer = 3
+    Friend Const specConThreeWayValveClose2 As Integer = 4
 
     ' First used in Pipe_Mod.vb.
     Friend Const visc_Model_Newtonian_Const As Integer = 0

@@ -2909,9 +2909,9 @@ End Enum
 
 ''' <summary>Used in SolveMod.84.vb, Valve_Cls.vb.</summary>
 Public Enum JctSpecialConditionEnum
-    JctSpecialConditionNone
-    jctSPECOpenCheckValve
-    jctSPECnone
+    JctSpecialConditionNone = 0 ' SpecialCondition codes (SpecCondEnum): 0 none, 1 closed, 2 open
+    jctSPECOpenCheckValve = 2
+    jctSPECnone = 0
 End Enum
 
 ''' <summary>Used in SolveMod.29.vb.</summary>
@@ -4081,9 +4081,9 @@ End Enum
 
 ''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
 Public Enum SpecialJunctionEnum
-    METER_CV_no_flow
-    NORMAL_JUNCTION
-    JctIsReliefOpenedByUser
+    METER_CV_no_flow = 2 ' SpecialCondition codes (SpecCondEnum): 0 none, 2 open: the graph's ignored control valve is "not controlling and in Full Open state" (RENVEVIAGraphFunctions.6.vb:146-148; ControlValve.10.vb:164), then normal again
+    NORMAL_JUNCTION = 0
+    JctIsReliefOpenedByUser = 2
 End Enum
 
 ''' <summary>Used in SOLVMOD2.28.vb.</summary>
@@ -5383,7 +5383,7 @@ End Enum
 
 ''' <summary>Used in Valve_Cls.vb.</summary>
 Public Enum normalJctSpecialConditionEnum
-    OpenValve
+    OpenValve = 2 ' SpecialCondition codes (SpecCondEnum): 0 none, 1 closed, 2 open; an open valve takes no loss (Valve_Cls.vb:209)
 End Enum
 
 ''' <summary>Used in Pipe_Mod.vb.</summary>

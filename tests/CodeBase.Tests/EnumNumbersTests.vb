@@ -197,8 +197,9 @@ Public Class EnumNumbersTests
         Next
     End Sub
 
-    ' The solver takes a valve's Cv as the user entered it and converts a Kv (Cv_From_K_Arrow),
-    ' with no estimate from the flow.
+    ' The solver set-up gives a valve with no special condition its own loss value (an open
+    ' valve, special condition 2, would take none), and the solver takes that Cv as the user
+    ' entered it and converts a Kv (Cv_From_K_Arrow), with no estimate from the flow.
     <Test>
     Public Sub SolverTakesTheValvesOwnCvOrKv()
         StartBehindLicenceCheck()
@@ -208,6 +209,8 @@ Public Class EnumNumbersTests
         For Each Code In {0, 7}
             JctObj(Index).JValve.LossType = Code
             JctObj(Index).JValve.LossValueUser = 20
+            JctObj(Index).JValve.SetupInitialSolverData(analysisTypeEnum.analysisTypeSteady)
+            Assert.That(JctObj(Index).JValve.LossValue(diaChangeEnum.diaSolver), [Is].EqualTo(20), Code.ToString())
             Dim Cv As Single = Cv_From_K_Arrow(Index, -1, Estimated)
             Assert.That(Estimated, [Is].False, Code.ToString())
             Assert.That(Cv, [Is].EqualTo(If(Code = 0, 20.0F, Kv_To_Cv(20))).Within(0.001), Code.ToString())
