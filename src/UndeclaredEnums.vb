@@ -289,8 +289,10 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
 Public Enum Model_Data_ID
-    cmdMDTagIsInCurrentScenario
-    cmdMDTagIsCBADDEDINCurrentScenario
+    ' The pipe model-data codes, as MDParameterNames (the Model Data grid's codes, Pipe_Cls.11.vb and .13.vb,
+    ' matched case by case); members whose case sets nothing have no code there (guesses, marked).
+    cmdMDTagIsInCurrentScenario = -1 ' the pipe list's pseudo-entry -1, "_Exists in Scenario" (GetMDParamDictionary)
+    cmdMDTagIsCBADDEDINCurrentScenario ' no code shows it: a guess
     cmdMDName
     cmdMDTagNumberType
     cmdMDSpecialConditions
@@ -311,14 +313,14 @@ Public Enum Model_Data_ID
     cmdMDPipeFluidViscosityValue
     cmdMDPipeFluidVaporPressureValue
     cmdMDPipeFluidBulkModulusValue
-    cmdMDPipeVLEFlash
-    cmdMDPipeVLEMinPressure
-    cmdMDPipeVLETemp
-    cmdMDPipeHeatTransfer
+    cmdMDPipeVLEFlash ' no code shows it: a guess
+    cmdMDPipeVLEMinPressure ' no code shows it: a guess
+    cmdMDPipeVLETemp ' no code shows it: a guess
+    cmdMDPipeHeatTransfer = 25
     cmdMDPipeTambValue
     cmdMDPipeU
     cmdMDPipeInitialFlow
-    cmdMDPipeDIDC
+    cmdMDPipeDIDC ' no code shows it: a guess
     cmdMDPipeOptimizationStatus
     cmdMDPipeOptimizationRange
     cmdMDPipeConstraintCounts
@@ -332,18 +334,18 @@ Public Enum Model_Data_ID
     cmdMDPipeJunction
     cmdMDShownOnWksp
     cmdMDPipeShownInOutput
-    cmdMDPipelineSheetLayout
-    cmdMDPipeReportShown
-    cmdMDPipeQuick
-    cmdMDPipeCheck
-    cmdMDPipeInputSheet
-    cmdMDPipeAnimation
-    cmdMDPipeResultSheet
-    cmdMDPipeGraph
-    cmdMDPipeGraph2
-    cmdMDPipeGraph3
-    cmdMDPipeTechnical
-    cmdMDPipeDesignFactorHT
+    cmdMDPipelineSheetLayout ' no code shows it: a guess
+    cmdMDPipeReportShown ' no code shows it: a guess
+    cmdMDPipeQuick ' no code shows it: a guess
+    cmdMDPipeCheck ' no code shows it: a guess
+    cmdMDPipeInputSheet ' no code shows it: a guess
+    cmdMDPipeAnimation ' no code shows it: a guess
+    cmdMDPipeResultSheet ' no code shows it: a guess
+    cmdMDPipeGraph ' no code shows it: a guess
+    cmdMDPipeGraph2 = 161 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeGraph3 = 162 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeTechnical = 163 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeDesignFactorHT = 51
     cmdMDPipeDesignAlert
     cmdMDPipeDesignFactor
     cmdMDPipeDesignFactorLosses
@@ -352,62 +354,62 @@ Public Enum Model_Data_ID
     cmdMDPipeLengthSquare
     cmdMDPipeWidthSquare
     cmdMDPipeLengthHoriz
-    cmdMDPipeLengthHalf
-    cmdMDPipeLengthHeight
-    cmdMDPipeLengthVert
-    cmdMDPipeWidthQuarter
-    cmdMDPipeWidthHalf
-    cmdMDPipeWidthThreeQuarter
-    cmdMDPipeLengthQuarter
-    cmdMDPipeLengthThreeQuarter
-    cmdMDPipeLengthShell
+    cmdMDPipeLengthHalf = 164 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthHeight = 165 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthVert = 166 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeWidthQuarter = 167 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeWidthHalf = 168 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeWidthThreeQuarter = 169 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthQuarter = 170 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthThreeQuarter = 171 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthShell = 66
     cmdMDPipeDiaShell
-    cmdMDPipeLength
-    cmdMDPipeWidth
+    cmdMDPipeLength ' no code shows it: a guess
+    cmdMDPipeWidth ' no code shows it: a guess
     cmdMDPipeResistance
-    cmdMDPipeResistanceInt
-    cmdMDPipeResistanceWall
-    cmdMDPipeResistanceIns1
-    cmdMDPipeResistanceIns2
-    cmdMDPipeResistanceIns3
-    cmdMDPipeResistanceExt
-    cmdMDPipeOpenPipe
-    cmdMDPipeClosedInputSheet
-    cmdMDPipeClosedCheck
-    cmdMDPipeClosedQuick
-    cmdMDPipeClosedResultSheet
-    cmdMDPipeClosedAdvancedReport
-    cmdMDPipeExpandDeclines
-    cmdMDPipeBGYes
-    cmdMDPipeBGNo
-    cmdMDPipeNPSHa
-    cmdMDPipeWavespeedSource
-    VM_Wavespeed
-    VM_Connector
-    VM_AmbientFluid
-    VM_AmbientVelocity
-    VM_HeatingMethod
-    VM_HTCWithHeatTraceU
-    VM_PowerPerLength
+    cmdMDPipeResistanceInt ' no code shows it: a guess
+    cmdMDPipeResistanceWall ' no code shows it: a guess
+    cmdMDPipeResistanceIns1 ' no code shows it: a guess
+    cmdMDPipeResistanceIns2 ' no code shows it: a guess
+    cmdMDPipeResistanceIns3 ' no code shows it: a guess
+    cmdMDPipeResistanceExt ' no code shows it: a guess
+    cmdMDPipeOpenPipe ' no code shows it: a guess
+    cmdMDPipeClosedInputSheet ' no code shows it: a guess
+    cmdMDPipeClosedCheck ' no code shows it: a guess
+    cmdMDPipeClosedQuick ' no code shows it: a guess
+    cmdMDPipeClosedResultSheet ' no code shows it: a guess
+    cmdMDPipeClosedAdvancedReport ' no code shows it: a guess
+    cmdMDPipeExpandDeclines = 121
+    cmdMDPipeBGYes ' no code shows it: a guess
+    cmdMDPipeBGNo ' no code shows it: a guess
+    cmdMDPipeNPSHa ' no code shows it: a guess
+    cmdMDPipeWavespeedSource = 136
+    VM_Wavespeed = 135
+    VM_Connector = 137
+    VM_AmbientFluid = 142
+    VM_AmbientVelocity = 141
+    VM_HeatingMethod = 146
+    VM_HTCWithHeatTraceU = 144
+    VM_PowerPerLength = 147
     VM_NumTurnsPerLen
-    VM_BuriedResistor
-    cmdMDPipeMStructBaseThicknessValue
+    VM_BuriedResistor = 143
+    cmdMDPipeMStructBaseThicknessValue = 130
     cmdMDPipeMStructBaseModulusValue
     cmdMDPipeMStructBasePoissonsValue
     cmdMDPipeMStructRestraint
     cmdMDPipeMStructRestraintValue
-    cmdMDPipeMStructRestraintCheck
-    cmdMDPipeMStructRestraintBuriedWC2
-    cmdMDPipeFillDrainHeader
-    cmdMDPipeFillDrainGasPressure
+    cmdMDPipeMStructRestraintCheck = 145
+    cmdMDPipeMStructRestraintBuriedWC2 = 156
+    cmdMDPipeFillDrainHeader = 157
+    cmdMDPipeFillDrainGasPressure = 159
     cmdMDPipeFillDrainGasTemperature
-    cmdMDPipeFillDrainVaporLiquidInterface
-    cmdMDPipeReferencePressure
-    cmdMDPipeZeroCostOptimize
-    cmdMDPipeIsJctConnector
-    cmdMDPipeServiceStart
+    cmdMDPipeFillDrainVaporLiquidInterface = 158
+    cmdMDPipeReferencePressure = 139
+    cmdMDPipeZeroCostOptimize = 110
+    cmdMDPipeIsJctConnector = 150
+    cmdMDPipeServiceStart = 101
     cmdMDPipeServiceEnd
-    cmdMDPipeScalingFactor
+    cmdMDPipeScalingFactor = 104
     cmdMDPipeScaleID
 End Enum
 
@@ -646,63 +648,65 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.10.vb.</summary>
 Public Enum MDParameterNames
-    PipeName
-    Defined
-    ZeroLengthConnectorFlag
-    Length
-    HydraulicDiameter
-    Roughness
-    Losses
-    DesignFactor
-    DesignFactorForLosses
-    DesignFactorForHeatTransfer
-    ScaleFactor
-    ScaledHydraulicDiameter
-    NumParallel
-    InitFlow
-    ConnectedJunctions
-    Geometry
-    Material
-    Size
-    PipeType
-    HTModel
-    AmbientTemp
-    AmbientFluid
-    AmbientFluidVelocity
-    SpecifiedHeatFlux
-    HeatTraceType
-    HeatTraceFlux
-    HeatTracePowerPerLength
-    HeatTraceNumberTurns
-    InsulationData
-    BuriedData
-    OuterPipeID
-    InnerPipeOD
-    DuctWidth
-    DuctHeight
-    FlowArea
-    WettedPerimiter
-    CoilDiameter
-    SpecialCondition
-    NumDesignLimits
-    Visible
-    OnWorkspace
-    OnOutput
-    OnVisualReport
-    ShowEquivalentLengths
-    EquivalentLengthUnits
-    AutomatedSizingLevel
-    CommonSizeGroup
-    CandidateSet
-    DesignRequirementList
-    ZeroCostElementIntialize
-    CostLibrary
-    CostMult_Material
-    CostMult_Installation
-    CostMult_Maintenance
-    CostMult_Fittings
-    ServiceStartTime
-    ServiceEndTime
+    ' The pipe model-data codes (mvarMDParameters): the Model Data grid's column titles and values
+    ' (Pipe_Cls.13.vb, Pipe_Cls.11.vb), SetMDDefaults and ConvertI4MDParam; Model_Data_ID holds the same codes.
+    PipeName = 1
+    Defined = 10
+    ZeroLengthConnectorFlag = 150
+    Length = 7
+    HydraulicDiameter = 9
+    Roughness = 11
+    Losses = 13
+    DesignFactor = 53
+    DesignFactorForLosses = 54
+    DesignFactorForHeatTransfer = 51
+    ScaleFactor = 104
+    ScaledHydraulicDiameter = 105
+    NumParallel = 12
+    InitFlow = 28
+    ConnectedJunctions = 40
+    Geometry = 8
+    Material = 4
+    Size = 5
+    PipeType = 6
+    HTModel = 25
+    AmbientTemp = 26
+    AmbientFluid = 142
+    AmbientFluidVelocity = 141
+    SpecifiedHeatFlux = 27
+    HeatTraceType = 146
+    HeatTraceFlux = 144
+    HeatTracePowerPerLength = 147
+    HeatTraceNumberTurns = 148
+    InsulationData = 70
+    BuriedData = 143
+    OuterPipeID = 55
+    InnerPipeOD = 56
+    DuctWidth = 66
+    DuctHeight = 67
+    FlowArea = 57
+    WettedPerimiter = 58
+    CoilDiameter = 59
+    SpecialCondition = 3
+    NumDesignLimits = 52
+    Visible = 2
+    OnWorkspace = 41
+    OnOutput = 42
+    OnVisualReport ' no code shows it: a guess, the number after OnOutput, as Model_Data_ID.cmdMDPipelineSheetLayout
+    ShowEquivalentLengths = 154
+    EquivalentLengthUnits = 155
+    AutomatedSizingLevel = 30
+    CommonSizeGroup = 33
+    CandidateSet = 31
+    DesignRequirementList = 32
+    ZeroCostElementIntialize = 110
+    CostLibrary = 34
+    CostMult_Material = 35
+    CostMult_Installation = 37
+    CostMult_Maintenance = 38
+    CostMult_Fittings = 36
+    ServiceStartTime = 101
+    ServiceEndTime = 102
 End Enum
 
 ''' <summary>Used in Junction_Mod.2.vb.</summary>

@@ -91,7 +91,7 @@ Public Class ScenarioTests
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(Log.Messages, [Is].Empty, "compare")
         Assert.That(Grid, Has.Some.EndsWith("|Base Scenario|Child"))
-        Assert.That(Grid, Has.Some.EndsWith("|100 feet|250 feet"))
+        Assert.That(Grid, Has.Some.EndsWith("|Length|100 feet|250 feet"), String.Join(vbLf, Grid))
     End Sub
 
 End Class
