@@ -530,8 +530,10 @@ ErrHandler:
 		End If
 
 		' This info string is parsed by ParseDBInfo. It matches the user library string below
-		' except for the source type and the write privilege, which here is read-only.
-		TempMsg = "5," & ToSTR(DatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal) & ",1," & ToSTR(DatabaseObject.dbusagetypeEnum.dbusageEngineering) & ",1," & ToSTR((DatabaseObject.dbdbfieldEnum.dbdbfieldFluidDensity)) & ",1," & ToSTR((DatabaseObject.dbdbfieldEnum.dbdbfieldColebrook)) & ",1," & ToSTR(DatabaseObject.dbdbfieldEnum.dbdbfieldRelativeRoughness) & ",1"
+		' except for the source type and the write privilege, which here is read-only. The five
+		' sections connected are those the program writes to these files and reads from them:
+		' fluids, components, pipe materials, insulation and additional losses.
+		TempMsg = "5," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldFluids) & ",1," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldComponent) & ",1," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldMaterial) & ",1," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldInsulation) & ",1," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldCustomFittingLoss) & ",1"
 		TempMsg = TempMsg & "," & GetDBName(DefInternalDBFile)
 		TempMsg = TempMsg & "," & ToSTR(1)
 		TempMsg = TempMsg & "," & ToSTR((DatabaseObject.dbwriteprivilegeEnum.dbwriteprivilegeReadOnly))
@@ -548,7 +550,7 @@ ErrHandler:
 		End If
 
 		' Same layout as the internal library string, but marked custom and writable.
-		TempMsg = "5," & ToSTR(DatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTCustom) & ",1," & ToSTR(DatabaseObject.dbusagetypeEnum.dbusageEngineering) & ",1," & ToSTR((DatabaseObject.dbdbfieldEnum.dbdbfieldFluidDensity)) & ",1," & ToSTR((DatabaseObject.dbdbfieldEnum.dbdbfieldColebrook)) & ",1," & ToSTR(DatabaseObject.dbdbfieldEnum.dbdbfieldRelativeRoughness) & ",1"
+		TempMsg = "5," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldFluids) & ",1," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldComponent) & ",1," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldMaterial) & ",1," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldInsulation) & ",1," & ToSTR(DatabaseObject.dbFieldTypes.dbFieldCustomFittingLoss) & ",1"
 		TempMsg = TempMsg & "," & GetDBName(UserData_FileName)
 		TempMsg = TempMsg & "," & ToSTR(1)
 		TempMsg = TempMsg & "," & ToSTR((DatabaseObject.dbwriteprivilegeEnum.dbwriteprivilegeWrite))

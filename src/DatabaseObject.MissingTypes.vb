@@ -7,21 +7,11 @@ Partial Class DatabaseObject
     Public Enum dbactivityEnum
         dbactivityEngineering
     End Enum
-    ''' <summary>Used in DBCustom_Mod.5.vb.</summary>
-    Public Enum dbdbfieldEnum
-        dbdbfieldFluidDensity
-        dbdbfieldColebrook
-        dbdbfieldRelativeRoughness
-    End Enum
     ''' <summary>Used in DBManage_Material_Form.5.vb.</summary>
     Public Enum dbstructureorigin
         Custom
         Size
         Material
-    End Enum
-    ''' <summary>Used in DBCustom_Mod.5.vb.</summary>
-    Public Enum dbusagetypeEnum
-        dbusageEngineering
     End Enum
     ''' <summary>Used in DBCustom_Mod.5.vb.</summary>
     Public Enum dbwriteprivilegeEnum
