@@ -113,8 +113,11 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in DBCustom_Mod.vb.</summary>
     Public Enum dbInputDataType
-        dbAllJunctionLossCstmFitLoss
-        dbFittingLossAddCritLen
+        ' Library section numbers (DatabaseObject.dbFieldTypes, as ListDBSectionItems and GetDBSectionHeader
+        ' take them): 20 is "[ADDITIONAL LOSSES]", which AddCustomAddLoss writes and ReadAddLosses reads.
+        dbAllJunctionLossCstmFitLoss = 20
+        ' Guesses no code shows, kept (1-4).
+        dbFittingLossAddCritLen = 1
         dbFittingLossAddCritDiamWays
         dbFittingLossAddCritErgnClass
         dbFittingLossAddCustom

@@ -112,9 +112,12 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const poweruptoEnum As Integer = 0
 
     ' First used in DBCustom_Mod.6.vb.
-    Friend Const DBLoss As Integer = 0
+    ' DBLoss: the additional losses' library section (dbFieldTypes.dbFieldCustomFittingLoss, as
+    ' dbInputDataType.dbAllJunctionLossCstmFitLoss). DBMaster and DBLibFromModel: the source types
+    ' whose items ReadAddLosses makes read-only, as the insulation reader does (1 and 3, ReadInsulationNames).
+    Friend Const DBLoss As Integer = 20
     Friend Const DBMaster As Integer = 1
-    Friend Const DBLibFromModel As Integer = 2
+    Friend Const DBLibFromModel As Integer = 3
     Friend Const DBAddLossCost As Integer = 3
     Friend Const DBEnergyCosts As Integer = 4
     Friend Const DBEnergyFromModel As Integer = 5
