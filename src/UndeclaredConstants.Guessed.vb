@@ -113,15 +113,20 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in DBCustom_Mod.6.vb.
     ' DBLoss: the additional losses' library section (dbFieldTypes.dbFieldCustomFittingLoss, as
-    ' dbInputDataType.dbAllJunctionLossCstmFitLoss). DBMaster and DBLibFromModel: the source types
-    ' whose items ReadAddLosses makes read-only, as the insulation reader does (1 and 3, ReadInsulationNames).
+    ' dbInputDataType.dbAllJunctionLossCstmFitLoss). DBMaster and DBLibFromModel are compared with a
+    ' source type (ReadAddLosses' read-only items) and with a category (the cost readers): DBLibFromModel
+    ' is 3 both ways, the other source type the insulation reader makes read-only (ReadInsulationNames)
+    ' and the category read encrypted (MeansCostData, as SetInternalFields reads it). DBMaster: a guess.
     Friend Const DBLoss As Integer = 20
     Friend Const DBMaster As Integer = 1
     Friend Const DBLibFromModel As Integer = 3
-    Friend Const DBAddLossCost As Integer = 3
-    Friend Const DBEnergyCosts As Integer = 4
+    ' The cost sections each reader then finds (CostMgr: ReadAllAddLossCosts 13, ReadAllEnergyCosts 15,
+    ' ReadAllJctCosts 11; ReadPipeMaterialCosts tests its own 12 by number). DBEnergyFromModel, compared
+    ' with a library's category, is the energy cost category 5 (dbcategoryEnum.dbcategoryEnergyCost).
+    Friend Const DBAddLossCost As Integer = 13
+    Friend Const DBEnergyCosts As Integer = 15
     Friend Const DBEnergyFromModel As Integer = 5
-    Friend Const DBJctCosts As Integer = 6
+    Friend Const DBJctCosts As Integer = 11
 
     ' First used in ControlValve.9.vb.
     Friend Const lossconstK As Integer = 0
