@@ -2387,8 +2387,10 @@ Friend Module GlobalDeclarations
         GraphProfileGrashoffNumberExt = 29
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
-        GraphAxialPointX = 30
         GraphProfileXDistance = 31
+        ' The axial X distance as GraphProfileXDistance: its callers set it against the PIPE_INTERNAL_X
+        ' positions (RENVEVIAGraphFunctions.5.vb).
+        GraphAxialPointX = GraphProfileXDistance
     End Enum
 
     Friend Enum GraphTypeEnum
