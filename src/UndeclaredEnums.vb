@@ -1349,6 +1349,8 @@ End Enum
 
 ''' <summary>Used in OptionsUnitItems_UC.vb, Pipe_Cls.25.vb.</summary>
 Public Enum eUnitFamily
+    ' No family the code shows: the 45 families (0-44, SetUpUnitArray) hold no custom one and custom
+    ' units join any family (EditCustomUnit). A guess, past the families.
     Custom = 100
     Length = 0
     Diameter = 10
