@@ -56,9 +56,8 @@ Partial Friend Class MDI_Form
         FORMGraph.Show()
         Call ShowWindow(FormGraphTabber, DockLayer.DockPanel4)
 
-		' FORMVisual is not docked here, but it must exist because its label is hidden at the end
-		' of every call.
 		FORMVisual = New VisualReport_Form
+		Call ShowWindow(FORMVisual, DockLayer.DockPanel5)
 		FORMSizingPanel = New SizingConfigPanel_Form
 		Call ShowWindow(FORMSizingPanel, DockLayer.DockPanel6)
 		

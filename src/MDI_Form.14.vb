@@ -665,8 +665,21 @@ Partial Friend Class MDI_Form
 
 	End Sub
 
+	''' <summary>
+	''' Shows the Visual Report control window, whose Show draws on the Visual Report window; that
+	''' window is then shown and made the active primary window. Prompt is False for the opening
+	''' that comes with switching to the Visual Report window (WindowPrimary): a model with no pipes
+	''' or junctions then opens nothing silently, where the command tells the user.
+	''' </summary>
 	Friend Sub MNU_ViewVisualReport(Optional ByVal Prompt As Boolean = True)
-
+		If MaxPipeIndex + MaxJctIndex = 0 Then
+			If Prompt Then ShowMessage("There are no pipes or junctions for a Visual Report.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
+			Exit Sub
+		End If
+		Dim VRControl As New VisualReportControl_Form
+		VRControl.ShowDialog(Me)
+		DockLayer.DockPanel5.Visible = True
+		If PrimaryWindowActive <> PrimaryWindowEnum.VISUAL_REPORT_WINDOW Then SetActiveForm(FORMVisual)
 	End Sub
 
 	Friend Sub MNU_CreateForceSet()

@@ -402,11 +402,16 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const COND_LE As Integer = 2
     Friend Const COND_E As Integer = 3
     Friend Const COND_GE As Integer = 4
-    Friend Const InputAndOutput As Integer = 5
-    Friend Const TransientVRImage As Integer = 6
-    Friend Const TransientListBoxs As Integer = 7
-    Friend Const InputOnly As Integer = 8
-    Friend Const DoesNotExist As Integer = 9
+    ' The Visual Report modes: InOutType indexes VisualOutput's per-mode arrays, 0 Input, 1 Steady
+    ' Output, 2 Transient Output (Graphics.VRModeEnum; the control window tests InOutType = 1 for
+    ' summary output and 2 for transient), and CurrentVRImage takes InOutType (BTN_Show_Click).
+    Friend Const InputAndOutput As Integer = 1
+    Friend Const TransientVRImage As Integer = 2
+    Friend Const TransientListBoxs As Integer = 2
+    Friend Const InputOnly As Integer = 0
+    ' OutputData.IsThereOutput's "no output" value: results are deleted by setting it to 0
+    ' (SolveMod.52.vb), and callers test "IsThereOutput = 0" for none (GraphData_Form.9.vb).
+    Friend Const DoesNotExist As Integer = 0
     Friend Const DefaultComplexity As Integer = 10
     Friend Const DBC_VisualReport As Integer = 11
 

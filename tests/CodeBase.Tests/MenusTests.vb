@@ -1,3 +1,5 @@
+Imports System.Windows.Forms
+
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class MenusTests
 
@@ -18,6 +20,61 @@ Public Class MenusTests
             Assert.That(FORMMDI.TB_OPENSPEC.Visible, [Is].True)
         Finally
             FORMMDI.SetActiveForm(FORMWorkspace)
+        End Try
+    End Sub
+
+    ' Issue 30: on a model of two junctions and a pipe without results, View > Visual Report
+    ' Control offers Input mode only; the input values chosen there (the pipe's and junctions'
+    ' names, the junctions' type) show on the Visual Report window, which becomes the active
+    ' primary window; Window > Workspace and Window > Visual Report switch to and from it.
+    <Test>
+    Public Sub VisualReportShowsChosenInputValues()
+        StartBehindLicenceCheck()
+        ' The program's message loop has gone idle since the start: the output parameter tables,
+        ' whose input entries the control window lists, are filled then.
+        Application.RaiseIdle(EventArgs.Empty)
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Api As New AFTAPI.AFTAPIService
+        Try
+            Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 200), [Is].Empty)
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 400, 200), [Is].Empty)
+            Assert.That(Api.AFTAPIAddPipe(1, 1, 2), [Is].Empty)
+            PipeObj(PipeIndexFromTag(1)).Name = "Line"
+            JctObj(JctIndexFromTag(1)).Name = "Inlet"
+            JctObj(JctIndexFromTag(2)).Name = "Outlet"
+            Dim OutputOffered As Boolean = True
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_View_VisualReportControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is VisualReportControl_Form Then Return False
+                    Dim VR = CType(F, VisualReportControl_Form)
+                    OutputOffered = VR.OPT_InputOutput_Output.Enabled
+                    For Each Grid As DradaVan In New DradaVan() {VR.GRD_PipeResults, VR.GRD_JctResults}
+                        For Row As Integer = 0 To Grid.Rows - 1
+                            If {"Name Of Pipe", "Name Of Junction", "Type Of Junction"}.Contains(Grid.TextMatrix(Row, 1)) Then
+                                Grid.SetCellCheck(Row, 0, C1.Win.C1FlexGrid.CheckEnum.TSChecked)
+                            End If
+                        Next
+                    Next
+                    AnswerNested(Sub() VR.BTN_Show.PerformClick())
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(OutputOffered, [Is].False)
+            Assert.That(FORMMDI.PrimaryWindowActive, [Is].EqualTo(PrimaryWindowEnum.VISUAL_REPORT_WINDOW))
+            Dim Labels As List(Of String) = FORMVisual.DiagramVR.Document.OfType(Of Northwoods.Go.GoGroup)().
+                SelectMany(Function(G) G.OfType(Of AFTDiagramLabel)()).Select(Function(L) L.Text).ToList()
+            Assert.That(Labels, Has.Some.Contains("Line"))
+            Assert.That(Labels.Any(Function(L) L.Contains("Inlet") AndAlso L.Contains("Assigned Pressure")), [Is].True)
+            Assert.That(Labels.Any(Function(L) L.Contains("Outlet") AndAlso L.Contains("Assigned Pressure")), [Is].True)
+
+            FORMMDI.tb_Window_Workspace.PerformClick()
+            FORMMDI.tb_Window_VisualReport.PerformClick()
+            Assert.That(FORMMDI.PrimaryWindowActive, [Is].EqualTo(PrimaryWindowEnum.VISUAL_REPORT_WINDOW))
+        Finally
+            FORMMDI.tb_Window_Workspace.PerformClick()
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            FORMMDI.MNU_FileNew()
         End Try
     End Sub
 
