@@ -1615,14 +1615,16 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
 Public Enum ReliefValveLossTypeConstants
-    CvConstant
-    KvConstant
-    EffectiveAreaConstant
-    KConstant
-    CaplugVariable
-    CvVariable
-    KvVariable
-    KVariable
+    ' The relief valve's LossType codes (ReliefValve.5.vb:29-52): the form's options write 0 Cv, 7 Kv,
+    ' 12 Cd with area, 1 K, 3 resistance curve, 5 Cv variable, 8 Kv variable; 2 is K variable.
+    CvConstant = 0
+    KvConstant = 7
+    EffectiveAreaConstant = 12
+    KConstant = 1
+    CaplugVariable = 3
+    CvVariable = 5
+    KvVariable = 8
+    KVariable = 2
 End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
@@ -1706,15 +1708,15 @@ End Enum
 
 ''' <summary>Used in CheckValve_Form.7.vb, Valve.10.vb.</summary>
 Public Enum LossTypes
-    optEquiv
-    optLossCv
-    optLoss
-    optCVCdA
-    CheckValveK
-    KvConstant
-    Constant
-    CheckValveCast
-    CheckValveCurve
+    optEquiv = 10 ' the valve's equivalent length (Valve.vb:72)
+    optLossCv = 18 ' Guessed: no code shows it; off 1, the K
+    optLoss = 7 ' the valve's Kv (converted to Cv, Valve.10.vb:425) and Cv (Valve.10.vb:536: a Kv or Cv valve)
+    optCVCdA = 0
+    CheckValveK = 0 ' the check valve's Cv, Kv, K and curve as the form shows them (CheckValve.4.vb:69-85)
+    KvConstant = 7
+    Constant = 1
+    CheckValveCast = 19 ' Guessed: no code shows it; off 7, the Kv
+    CheckValveCurve = 3
 End Enum
 
 ''' <summary>Used in Fluid_Mod.vb.</summary>
@@ -1927,10 +1929,10 @@ End Enum
 
 ''' <summary>Used in CheckValve.2.vb.</summary>
 Public Enum lossvaluetypeEnum
-    ReadValue
-    ReadTSOR
-    ReadKv
-    CurveFitK
+    ReadValue = 0 ' Guessed
+    ReadTSOR = 0 ' the check valve's Cv, Kv and K (CheckValve.4.vb:69-82), as the messages name them
+    ReadKv = 7
+    CurveFitK = 1
 End Enum
 
 ''' <summary>Used in Valve_Cls.vb.</summary>
@@ -2080,14 +2082,15 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.8.vb.</summary>
 Public Enum JctLossTypeEnum
-    Constant_Cv
-    Constant_Kv_ZeroLift
-    Constant_K
-    Constant_Cv_ZeroLift
-    TableLift_vs_Cv
-    Variable_Cv
-    Variable_Kv
-    Constant_CdA
+    ' The relief valve's LossType codes as its form reads them into its options (ReliefValve.5.vb:29-52).
+    Constant_Cv = 0
+    Constant_Kv_ZeroLift = 7
+    Constant_K = 1
+    Constant_Cv_ZeroLift = 18 ' Guessed: no code shows it; off 3, the resistance curve
+    TableLift_vs_Cv = 3
+    Variable_Cv = 5
+    Variable_Kv = 8
+    Constant_CdA = 12
 End Enum
 
 ''' <summary>Used in SolveMod.78.vb.</summary>
@@ -2163,17 +2166,18 @@ End Enum
 
 ''' <summary>Used in ReliefValve.2.vb.</summary>
 Public Enum reliefvalveLossTypeEnum
-    reliefValveLossTypeConstantCV
-    reliefValveLossTypeConstantK
-    reliefValveLossTypeVariableCurveFit
-    reliefValveLossTypeVariableXY
-    reliefValveLossTypeVariableCv
-    reliefValveLossTypeConstantKv
-    reliefValveLossTypeVariableKv
-    reliefValveLossTypeEffectiveOrificeArea_API
-    reliefValveLossTypeEffectiveOrificeArea_BSI
-    reliefValveLossTypeEffectiveOrificeArea_General
-    reliefValveLossTypeConstantCdA
+    ' The relief valve's LossType codes (ReliefValve.5.vb:29-52).
+    reliefValveLossTypeConstantCV = 0
+    reliefValveLossTypeConstantK = 1
+    reliefValveLossTypeVariableCurveFit = 2
+    reliefValveLossTypeVariableXY = 3
+    reliefValveLossTypeVariableCv = 5
+    reliefValveLossTypeConstantKv = 7
+    reliefValveLossTypeVariableKv = 8
+    reliefValveLossTypeEffectiveOrificeArea_API = 18 ' Guessed: no code shows these; off 7 and 8, the Kv types
+    reliefValveLossTypeEffectiveOrificeArea_BSI = 19
+    reliefValveLossTypeEffectiveOrificeArea_General = 20
+    reliefValveLossTypeConstantCdA = 12
 End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
@@ -2261,10 +2265,14 @@ Public Enum nomGeometryEnum
     nomGeomNoncylinder
 End Enum
 
-''' <summary>Used in SolveMod.48.vb.</summary>
+''' <summary>
+''' Used in SolveMod.48.vb, where a tolerance type (AS_ToleranceUC: 0 absolute, 1 relative, 2 either,
+''' 3 both) unequal to ValueInSystemUnits takes the absolute value and one unequal to NotUsed the
+''' relative value: 1 needs no absolute value, 0 no relative one.
+''' </summary>
 Public Enum eToleranceType
-    ValueInSystemUnits
-    NotUsed
+    ValueInSystemUnits = 1
+    NotUsed = 0
 End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
@@ -2438,14 +2446,17 @@ End Enum
 
 ''' <summary>Used in Output_Mod.7.vb, SolveMod.48.vb.</summary>
 Public Enum eSolutionMethod
-    MACH_NO_MARCH_SOLUTION
-    LENGTH_MARCH_SOLUTION
-    MACH_NO_MARCH_LENGTH_LIMIT_SOLUTION
-    LENGTH_MARCH_MACH_NO_LIMIT_SOLUTION
-    LUMPED_ADIABATIC_SOLUTION
-    LUMPED_ISOTHERMAL_SOLUTION
-    constant_density
-    isenthalpic
+    ' SolutionData.SolutionMethod's codes as ComponentData.15.vb:124-131 names them.
+    MACH_NO_MARCH_SOLUTION = 2
+    LENGTH_MARCH_SOLUTION = 3
+    MACH_NO_MARCH_LENGTH_LIMIT_SOLUTION = 4
+    LENGTH_MARCH_MACH_NO_LIMIT_SOLUTION = 5
+    LUMPED_ADIABATIC_SOLUTION = 6
+    LUMPED_ISOTHERMAL_SOLUTION = 7
+    ' The two lumped methods (SolveMod.48.vb:236); the one that needs the isothermal temperature
+    ' (set only for method 7, AS_SolutionMethodUC.4.vb:128) is 7.
+    constant_density = 7
+    isenthalpic = 6
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.5.vb, SOLVMOD2.27.vb.</summary>
@@ -3235,9 +3246,12 @@ End Enum
 
 ''' <summary>Used in AS_SolutionMethodUC.4.vb, AS_SolutionMethodUC.6.vb, SOLVMOD2.24.vb and 2 more.</summary>
 Public Enum SolutionMethodEnum
-    SolutionMethod_SolveAutomatic
-    LinearTheory
-    Linearized
+    ' 1 was the automatic path, now stored as lumped (AS_SolutionMethodUC.3.vb:269-272).
+    SolutionMethod_SolveAutomatic = 1
+    ' Guessed: no stored method is linear (the files hold 2-7, FileIO_Mod.5.vb:469,
+    ' SCENARIO.4.vb:279, and 1), so these name none of the stored codes.
+    LinearTheory = -1
+    Linearized = -2
     ' Stored method codes (SolutionCtrlInfo.SolutionMethod): 2 Mach march, 3 length march, 4 Mach
     ' march with length limits, 5 length march with Mach limits, 6 lumped adiabatic, 7 lumped
     ' isothermal.
@@ -3247,7 +3261,7 @@ Public Enum SolutionMethodEnum
     PressureLoss = 4
     ModifiedPressureLoss = 3
     AdiabaticSteamSolution = 5
-    LNSrchOnAllFlows = 9
+    LNSrchOnAllFlows = 9 ' Guessed: no code shows this code (the number it had)
 End Enum
 
 ''' <summary>Used in Pump_Form.21.vb.</summary>
@@ -3442,22 +3456,26 @@ Public Enum AccuracyEnum
     High
 End Enum
 
-''' <summary>Used in SolveMod.38.vb.</summary>
+''' <summary>Used in SolveMod.38.vb, compared with OutputToPrinter/OutputToFile, which hold a check box's state (OutputControl_Form.11.vb; 1 in SolveMod.42.vb:1087).</summary>
 Public Enum AFTOutput
-    AFT_YES
+    AFT_YES = 1
 End Enum
 
-''' <summary>Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb.</summary>
+''' <summary>
+''' Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb. The pipe Geometry codes of GeometryText (Pipe_Mod.vb) and
+''' PipeGeomEnum: 0 cylindrical pipe, 1 annulus (bore from two dimensions), 2 noncylindrical (area and
+''' perimeter), 3 helical tube (coil), 4 rectangular duct.
+''' </summary>
 Public Enum pipeGeometries
-    Cylinder
-    Coil
-    Rectangle
-    Open_Rectangular
-    Closed_Rectangular
-    cylindrical
-    Rectangular
-    noncylindrical
-    Annular
+    Cylinder = 0
+    Coil = 3
+    Rectangle = 1
+    Open_Rectangular = 2
+    Closed_Rectangular = 4
+    cylindrical = 0
+    Rectangular = 4
+    noncylindrical = 2
+    Annular = 1
 End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
@@ -3740,11 +3758,13 @@ End Enum
 Public Enum FluidType
     bayerSolutionOrMEC = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.5.vb:115)
     AFTFluid = 1 ' a new Fluid's type (Fluid.vb:1518), which DBManage_Fluid_Form.vb:94 takes on
+    ' SOLVMOD2.4.vb's pure-fluid case (one pure fluid, the project fluid 1 its property arrays
+    ' read) must take a standard-library fluid: SingleFluid is type 1.
+    SingleFluid = 1
     ' Guessed from here on: no code shows which fluid types these are.
-    LatestREFPROP
+    LatestREFPROP = 2
     REFPROP
-    SingleFluid
-    MixedFluid
+    MixedFluid = 5
     RealFluid
     MixtureFraction
     FlowAssurance
@@ -4039,9 +4059,13 @@ Public Enum TransientEventCodes
     MultiConditionCode
 End Enum
 
-''' <summary>Used in ComponentData.11.vb.</summary>
+''' <summary>
+''' Used in ComponentData.11.vb. The tolerance types of the tolerance panel (AS_ToleranceUC): 0 absolute,
+''' 1 relative, 2 either, 3 both. The defaults that use this member give only relative tolerances,
+''' which the panel's and ToleranceStatus's checks accept for type 1 alone.
+''' </summary>
 Public Enum ToleranceCriteriaEnum
-    Absolute
+    Absolute = 1
 End Enum
 
 ''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
@@ -4256,12 +4280,16 @@ Public Enum JuncObj
     CJE_ControlValve
 End Enum
 
-''' <summary>Used in SOLVE.Mod.vb.</summary>
+''' <summary>
+''' Used in SOLVE.Mod.vb, compared with a junction's ModelStatus, which is 0 when open and 1 to 5 or 11
+''' otherwise (SolveMod.47.vb, SolveMod.46.vb, SolveMod.63.vb); no code stores these statuses, so they
+''' are numbered after 11 (and IOFlowModule.Mod_StatEnum's 12 and 13) to match none.
+''' </summary>
 Public Enum JctModelStatus
-    jctMdlStsSourceFlow
-    jctMdlStsSingleSupply
-    jctMdlStsSingleDemand
-    jctMdlStsTank
+    jctMdlStsSourceFlow = 14
+    jctMdlStsSingleSupply = 15
+    jctMdlStsSingleDemand = 16
+    jctMdlStsTank = 17
 End Enum
 
 ''' <summary>Used in Pipe_Form.4.vb.</summary>
@@ -4950,7 +4978,9 @@ End Enum
 
 ''' <summary>Used in Units_Mod.vb.</summary>
 Public Enum ObjectStatusEnum
-    statusActive
+    ' Compared with the unit data's FamilyStatus and UnitType().Status (Units_Mod.vb:233, 514,
+    ' 518), which hold Units_Mod.14.vb's unitstatusEnum.
+    statusActive = unitstatusEnum.unitstatusActive
 End Enum
 
 ''' <summary>Used in JunctionCommon.10.vb, JunctionCommon.5.vb, ModelData_Mod.6.vb and 2 more.</summary>
@@ -5113,10 +5143,10 @@ Public Enum CurveFitmodeEnum
     CurveFitCurve
 End Enum
 
-''' <summary>Used in SOLVMOD2.24.vb.</summary>
+''' <summary>Used in SOLVMOD2.24.vb, compared with Fluid.ViscosityCurveFitType: the fit codes of Fluid.vb, -3 polynomial and 2 x-y table (raw data, where viscosity is data column 2 and specific heat 3, as CP_Arrow reads).</summary>
 Public Enum CurveFitEquationType
-    Eml_Eqn
-    LogLog
+    Eml_Eqn = -3
+    LogLog = 2
 End Enum
 
 ''' <summary>Used in SizingCostDatabase_UC.11.vb.</summary>
@@ -5161,67 +5191,79 @@ End Enum
 
 ''' <summary>Used in CheckValve.3.vb, CheckValve.7.vb, CheckValve.vb and 10 more.</summary>
 Public Enum losstypeEnum
-    UserSpecLoss
-    HeadLoss
-    udefConstantLossEnum
-    udefKvEquationEnum
-    udefConstantKEnum
-    udefCurveFitFofThetaEnum
-    udefCurveFitFofXposnEnum
-    hlkCdA
-    xTcurve
-    LossValue
-    LossCoeff
-    MassFlowRate
-    HeatExchLossCoeffRatedFlowCols
-    HeatExchLossCoeffVsFlow
-    ZeroLoss
-    ROWELink
-    lossCoefficient
-    lossFanno
-    lossCrane
-    FannoFlowGivenCd
-    UserGiven
-    intDetailed
-    intSimple
-    losstypeCV_OR_KV
-    losstypeNUMBER_OF_VELOCITY_HEADS
-    losstypeCV_POINTS_FROM_TABLE
-    losstypeKV_POINTS_FROM_TABLE
-    lossCv
-    lossK
-    lossKv
-    LossValueCv
-    LossValueXt
-    LossValueKv
-    LossValueCvXt
-    LossValueK
-    LossValueF
-    lossKLUnits
-    lossCvUnits
-    lossKvUnits
-    lossCdA
-    lossEnumCd
-    lossEnumCdInlineClose
-    lossEnumKConstantUser
-    lossEnumKConstantCalc
-    lossEnumResistanceCurve
-    lsValveCurve
-    lsCdA
-    lsValveOpenSpec
-    lsDimRatio
+    ' Each junction's LossType codes, as its own code writes and shows them (lossModelEnum's numbers):
+    ' 0 Cv, 1 K, 2 K variable, 3 resistance curve, 5 Cv variable, 7 Kv, 8 Kv variable, 12 CdA, 14
+    ' inline Cd; tees 0 post-loss, 1 detailed, 2 simple (TeeWye.vb:220-229). Heat exchanger
+    ' (HeatExchanger.5.vb:41-52, .3.vb:46-62): 1 K, 2 and 3 the curves that read raw data. Check
+    ' valve (CheckValve.4.vb:69-85): 0 Cv, 7 Kv, 1 K, 2, 3. Valve (Valve_Cls_A.vb:243-252, SolveMod.78):
+    ' 0 Cv, 1 K, 7 Kv; the change-parameter rows (ValveInstance.vb, ComponentData.8.vb) pair the two
+    ' with xT and percent open (0, 7), the third takes a zero value (K, 1). Relief valve
+    ' (ReliefValve.5.vb:29-52, .9.vb:599, .10.vb:444): 0, 7, 1, 5 and 8 with xT, 12 Cd with area;
+    ' the two variable ones (5, 8) stand in one case, which is which is not shown. Solver
+    ' (SOLVMOD2.31.vb): the user's value is returned as a Cv, a Kv converted, 5 and 8 the tables.
+    ' Orifice (Orifice_Form.7.vb:114-121): 0 Cd, 1 K, 3 curve, 14 inline Cd. Members no code
+    ' shows keep their guessed numbers.
+    UserSpecLoss = 2
+    HeadLoss = 3
+    udefConstantLossEnum = 0
+    udefKvEquationEnum = 7
+    udefConstantKEnum = 1
+    udefCurveFitFofThetaEnum = 2
+    udefCurveFitFofXposnEnum = 3
+    hlkCdA = 18 ' Guessed: no code shows it; off 7, a valve's Kv
+    xTcurve = 8 ' Guessed
+    LossValue = 1
+    LossCoeff = 2
+    MassFlowRate = 3
+    HeatExchLossCoeffRatedFlowCols = 12 ' Guessed
+    HeatExchLossCoeffVsFlow = 13 ' Guessed
+    ZeroLoss = 14 ' Guessed
+    ROWELink = 15 ' Guessed
+    lossCoefficient = 0
+    lossFanno = 1
+    lossCrane = 7
+    FannoFlowGivenCd = 19 ' Guessed
+    UserGiven = 20 ' Guessed
+    intDetailed = 1
+    intSimple = 2
+    losstypeCV_OR_KV = 7
+    losstypeNUMBER_OF_VELOCITY_HEADS = 0
+    losstypeCV_POINTS_FROM_TABLE = 5
+    losstypeKV_POINTS_FROM_TABLE = 8
+    lossCv = 0
+    lossK = 1
+    lossKv = 7
+    LossValueCv = 0
+    LossValueXt = 8
+    LossValueKv = 7
+    LossValueCvXt = 5
+    LossValueK = 1
+    LossValueF = 12
+    lossKLUnits = 1
+    lossCvUnits = 0
+    lossKvUnits = 7
+    lossCdA = 39 ' Guessed
+    lossEnumCd = 0
+    lossEnumCdInlineClose = 14
+    lossEnumKConstantUser = 1
+    lossEnumKConstantCalc = 43 ' Guessed
+    lossEnumResistanceCurve = 3
+    lsValveCurve = 0
+    lsCdA = 1
+    lsValveOpenSpec = 7
+    lsDimRatio = 48 ' Guessed
 End Enum
 
 ''' <summary>Used in ControlValve.vb, JunctionCommon.4.vb, Valve_Cls.vb.</summary>
 Public Enum ValveLossTypeEnum
-    ValveLossCV
-    ValveLossK
-    valveLossTypeCv
-    valveLossTypeKv
-    valveLossTypeEquivLength
-    valveLossTypeCvCurveFit
-    valveLossTypeSystemHead
-    LossTypeBaseAreaRatio
+    ValveLossCV = 0 ' the control valve's LossType: 0 Cv, 1 K, 7 Kv (ControlValve.2.vb:105-123)
+    ValveLossK = 1
+    valveLossTypeCv = 0 ' the valve's: 0 Cv, 7 Kv (Valve_Cls_A.vb:243-252), 10 equivalent length (Valve.vb:72)
+    valveLossTypeKv = 7
+    valveLossTypeEquivLength = 10
+    valveLossTypeCvCurveFit = 5 ' the Cv polynomial (lossModelEnum.lossModelCvPolynomial)
+    valveLossTypeSystemHead = 6 ' Guessed
+    LossTypeBaseAreaRatio = 18 ' Guessed: no code shows it; off 7, the Kv
 End Enum
 
 ''' <summary>Used in SOLVMOD2.28.vb, SOLVMOD2.7.vb.</summary>
@@ -5564,7 +5606,7 @@ End Enum
 
 ''' <summary>Used in SolutionProgress_Form.vb.</summary>
 Public Enum SolutionMethodStyle
-    flModifiedLumped
+    flModifiedLumped = 6 ' the lumped method run first in the user's method's place (SolveMod.49.vb:42)
 End Enum
 
 ''' <summary>Used in MDI_Form.14.vb.</summary>
@@ -5680,10 +5722,10 @@ Public Enum PropStatusEnum
     defstatinvalid
 End Enum
 
-''' <summary>Used in SolveMod.15.vb.</summary>
+''' <summary>Used in SolveMod.15.vb, compared with Fluid.FluidType, where 2 and 3 are the Chempak fluid types (issue 24, item 1; Fluid.ParseData: 2 To 3 premix and parametric).</summary>
 Public Enum ProgType
-    ChilledWater
-    Glycol
+    ChilledWater = 2
+    Glycol = 3
 End Enum
 
 ''' <summary>Used in GraphData_Form.32.vb.</summary>
@@ -5935,10 +5977,10 @@ Public Enum ExitTypeEnum
     pressureExit
 End Enum
 
-''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more.</summary>
+''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more. Each member's name ends in its number.</summary>
 Public Enum ErrorCode
-    REFPROP_Fluid_Files_Not_Found_5
-    REFPROP_Cannot_Be_Used_304
+    REFPROP_Fluid_Files_Not_Found_5 = 5
+    REFPROP_Cannot_Be_Used_304 = 304
 End Enum
 
 ''' <summary>Used in Pipe_Form.17.vb.</summary>
@@ -6270,7 +6312,7 @@ End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
 Public Enum zTeeLossTypeEnum
-    SimpleTee
+    SimpleTee = 2 ' a tee's simple loss (TeeWye.vb:222)
 End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
@@ -7159,9 +7201,9 @@ Public Enum ImpellerTypeEnum
     ImpellerRatio
 End Enum
 
-''' <summary>Used in Junction_Mod.8.vb.</summary>
+''' <summary>Used in Junction_Mod.8.vb. A junction's default icon size is -1 (JunctionCommon.10.vb, GlobalEdit_JctCommon_Form, Workspace_Mod.15.vb).</summary>
 Public Enum ImageSizeEnum
-    isizeUndefined
+    isizeUndefined = -1
 End Enum
 
 ''' <summary>Used in SolveMod.73.vb.</summary>
