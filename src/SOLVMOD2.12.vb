@@ -314,7 +314,8 @@ Partial Module SOLVMOD2
                                             'Transfered mass flows in leg's positive direction, so take care sign as JctObj LegsAtJctSigned will use positive does not mean into the jct
                                             TotalFlowAtJct += SolverLegObj(i1).FlowLeg * Sign(JctObj(JctIndex).LegsAtJctSigned(LegAtJctIndx))
                                             'Check enclosed valves to see that they are choked protecting downstream
-                                        ElseIf (SolverLegObj(i1).LegType = SolverLegObject.legtypeEnum.legtypeVariable) And (SolverLegObj(i1).ChokeStatus >= GlobalDeclarations.ChokeParams.UNCHOKED) Then
+                                            ' (choked in any way: this routine's own test, >= CHOKE_DEPENDENT, as below)
+                                        ElseIf (SolverLegObj(i1).LegType = SolverLegObject.legtypeEnum.legtypeVariable) And (SolverLegObj(i1).ChokeStatus >= GlobalDeclarations.ChokeParams.CHOKE_DEPENDENT) Then
                                             flagCHOKE = flagCHOKE + 1
                                             TotalFlowAtJct += SolverLegObj(i1).FlowLeg * Sign(JctObj(JctIndex).LegsAtJctSigned(LegAtJctIndx))
                                             'Note jct that has the dependent leg flow into the jct should not check non-dependent legs at jct for unchoked condition - this pressure is set already from other flow values by design

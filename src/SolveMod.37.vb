@@ -748,7 +748,8 @@ Partial Module SolveMod
                                     FirstKnownFlowFound += 1
                                     KnownFlow += SolverLegObj(PipeIndex).FlowLeg * Math.Sign(JctObj(jct).LegsAtJctSigned(PipeInJctIndex))
                                     KnownFlowUser += SolverLegObj(PipeIndex).FlowLegUserUnits * CommonNumbers.Sign(JctObj(jct).LegsAtJctSigned(PipeInJctIndex), True)
-                                ElseIf SolverLegObj(PipeIndex).LegType >= SolverLegObject.legtypeEnum.legtypeVariable And Not SolverLegObj(PipeIndex).LegType = SolverLegObject.legtypeEnum.legtypeTopping And (Not JctIsPRV(jct) And Not JctIsPSV(jct) And Pump_Mod.PumpCtrlState(jct) <= 4) Then
+                                    ' Below: a balanced neighbour, not a variable one (its flow is unknown), as in SolveMod.56.vb's twin test (>= 2).
+                                ElseIf SolverLegObj(PipeIndex).LegType >= SolverLegObject.legtypeEnum.legtypeDependentIndirect And Not SolverLegObj(PipeIndex).LegType = SolverLegObject.legtypeEnum.legtypeTopping And (Not JctIsPRV(jct) And Not JctIsPSV(jct) And Pump_Mod.PumpCtrlState(jct) <= 4) Then
                                     SecondKnownFlowFound += 1
                                     KnownFlow += SolverLegObj(PipeIndex).FlowLeg * Math.Sign(JctObj(jct).LegsAtJctSigned(PipeInJctIndex))
                                     KnownFlowUser += SolverLegObj(PipeIndex).FlowLegUserUnits * CommonNumbers.Sign(JctObj(jct).LegsAtJctSigned(PipeInJctIndex), True)
@@ -762,8 +763,8 @@ Partial Module SolveMod
                             Next PipeInJctIndex
 
                             ' Summed is used only when every counted neighbour is a known leg. Any
-                            ' counted variable neighbour leads instead to DependentIndirect, whose
-                            ' flow comes from the neighbours' current values.
+                            ' counted balanced neighbour (DependentIndirect or above) leads instead to
+                            ' DependentIndirect, whose flow comes from the neighbours' current values.
                             If FirstKnownFlowFound > 0 And SecondKnownFlowFound = 0 And SolverLegObj(j).LegType < SolverLegObject.legtypeEnum.legtypeTopping Then
                                 ' the only other legs at the junction have a known independent flow,...
                                 With SolverLegObj(j)
