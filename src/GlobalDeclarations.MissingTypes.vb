@@ -172,7 +172,9 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Valve.9.vb.</summary>
     Public Enum exitTypeEnum
-        ExitType_Atm
+        ' The exit valve, with one pipe: the valve window writes ExitType -1 for an exit valve and 0
+        ' for an inline one (Valve_Form.13.vb), as PipeExitType.exitPressure reads it.
+        ExitType_Atm = -1
     End Enum
     ''' <summary>Used in AnalysisSetup/TransientData.vb.</summary>
     Public Enum Finite_Difference_Method
