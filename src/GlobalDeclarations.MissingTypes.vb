@@ -527,7 +527,11 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Valve.9.vb.</summary>
     Public Enum PropGridPageEnum
-        Settings
+        ' The copy level of the settings-only copy: the other junction types' CopyJctTypeFrom copy
+        ' the same pressure, flow, curve-fit and reference-density settings at CopyLevel = 6
+        ' (CheckValve.9.vb, Screen_Cls.vb; JunctionCommon.CopyMeFrom passes level 6 on), and 0 is
+        ' the full copy.
+        Settings = 6
     End Enum
     ''' <summary>Used in Pump_Form.9.vb.</summary>
     Public Enum pumpcontrolifexceedsEnum
