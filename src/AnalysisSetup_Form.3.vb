@@ -240,6 +240,9 @@ Partial Public Class AnalysisSetup_Form
             Next
         End If
         SetChecklistStatuses(InitialAnalysisData)
+        ' close the form as Cancel: Mono ends the modal loop (and enables the other windows again)
+        ' only for a form whose DialogResult is set
+        DialogResult = DialogResult.Cancel
         MyBase.Dispose()
     End Sub
 

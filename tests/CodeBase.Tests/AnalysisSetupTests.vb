@@ -42,6 +42,7 @@ Public Class AnalysisSetupTests
         Dim Old As Integer = ComponentData.SolutionData.MaxIterations
         SetMaxIterations(Old + 456, "BTN_Cancel")
         Assert.That(ComponentData.SolutionData.MaxIterations, [Is].EqualTo(Old))
+        Assert.That(FORMMDI.Enabled, [Is].True, "the main window is enabled again after Cancel")
     End Sub
 
     ' The Parametric Settings button opens the window at its Parametric Study section: a new
