@@ -175,7 +175,9 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Valve.9.vb.</summary>
     Public Enum exitTypeEnum
-        ExitType_Atm
+        ' The exit valve, with one pipe: the valve window writes ExitType -1 for an exit valve and 0
+        ' for an inline one (Valve_Form.13.vb), as PipeExitType.exitPressure reads it.
+        ExitType_Atm = -1
     End Enum
     ''' <summary>Used in AnalysisSetup/TransientData.vb.</summary>
     Public Enum Finite_Difference_Method
@@ -528,7 +530,11 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Valve.9.vb.</summary>
     Public Enum PropGridPageEnum
-        Settings
+        ' The copy level of the settings-only copy: the other junction types' CopyJctTypeFrom copy
+        ' the same pressure, flow, curve-fit and reference-density settings at CopyLevel = 6
+        ' (CheckValve.9.vb, Screen_Cls.vb; JunctionCommon.CopyMeFrom passes level 6 on), and 0 is
+        ' the full copy.
+        Settings = 6
     End Enum
     ''' <summary>Used in Pump_Form.9.vb.</summary>
     Public Enum pumpcontrolifexceedsEnum

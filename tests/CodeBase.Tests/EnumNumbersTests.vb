@@ -153,17 +153,23 @@ Public Class EnumNumbersTests
         End With
     End Sub
 
-    ' A check valve's and a relief valve's window shows the Kv loss model its junction holds (7,
-    ' the code the junctions' own code writes and lists) and writes it back on OK.
+    ' A valve window shows the codes its junction holds, as the junction's own code writes and
+    ' lists them, and writes them back on OK: a check valve's and a relief valve's Kv loss model
+    ' (7), a relief valve at an exit (2), a flow control valve (2).
     <Test>
-    Public Sub ValveWindowsKeepTheLossModelTheyShow()
+    Public Sub ValveWindowsShowAndKeepTheirJunctionsCodes()
         StartBehindLicenceCheck()
         Dim Cancel As Boolean
-        For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE}
+        For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE}
             Dim Index As Integer = BuildTwoPipeModel(Kind)
-            Dim Loss As Object = JctObj(Index).SpecificJunctionType
-            Loss.LossType = 7
-            Loss.LossValueUser = 20
+            Dim Valve As Object = JctObj(Index).SpecificJunctionType
+            If Kind = JunctionTypeEnum.CONTROL_VALVE Then
+                Valve.ValveType = 2
+            Else
+                Valve.LossType = 7
+                Valve.LossValueUser = 20
+                If Kind = JunctionTypeEnum.RELIEF_VALVE Then Valve.ValveType = 2
+            End If
             Dim Checked As Boolean
             FORMWorkspace.WorkspaceJctIndex = Index
             Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
@@ -171,7 +177,9 @@ Public Class EnumNumbersTests
                     If TypeOf F Is CheckValve_Form Then
                         Checked = CType(F, CheckValve_Form).OPT_Loss_KvConstant.Checked
                     ElseIf TypeOf F Is ReliefValve_Form Then
-                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked
+                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked And CType(F, ReliefValve_Form).OPT_ValveType_Exit.Checked
+                    ElseIf TypeOf F Is ControlValve_Form Then
+                        Checked = CType(F, ControlValve_Form).OPT_ValveType_FCV.Checked
                     Else
                         Return False
                     End If
@@ -180,7 +188,11 @@ Public Class EnumNumbersTests
                 End Function)
             Assert.That(Log.Failure, [Is].Null, Kind.ToString())
             Assert.That(Checked, [Is].True, Kind.ToString())
-            Assert.That(JctObj(Index).SpecificJunctionType.LossType, [Is].EqualTo(7), Kind.ToString())
+            If Kind = JunctionTypeEnum.CONTROL_VALVE Then
+                Assert.That(JctObj(Index).JControlValve.ValveType, [Is].EqualTo(2), Kind.ToString())
+            Else
+                Assert.That(JctObj(Index).SpecificJunctionType.LossType, [Is].EqualTo(7), Kind.ToString())
+            End If
             ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
         Next
     End Sub
@@ -200,6 +212,25 @@ Public Class EnumNumbersTests
             Assert.That(Estimated, [Is].False, Code.ToString())
             Assert.That(Cv, [Is].EqualTo(If(Code = 0, 20.0F, Kv_To_Cv(20))).Within(0.001), Code.ToString())
         Next
+    End Sub
+
+    ' The solver's sound power level check (CheckSoundPowerLevel) reads the junction output it
+    ' names (69) and posts its warning as a message type the message manager keeps.
+    <Test>
+    Public Sub SoundPowerWarningReachesTheMessages()
+        StartBehindLicenceCheck()
+        Dim Index As Integer = BuildTwoPipeModel(JunctionTypeEnum.BRANCH)
+        Dim Shown As Integer = ComponentData.JctOutputParams(69).DisplayStatus
+        Try
+            ComponentData.JctOutputParams(69).DisplayStatus = 1
+            JctObj(Index).SoundPowerLevel = 160
+            MessageManager.Clear()
+            CheckSoundPowerLevel()
+            Assert.That(MessageManager.GetAllMessages(), Has.Some.Contains(JctObj(Index).NumberAndName(True, 1, False)))
+        Finally
+            ComponentData.JctOutputParams(69).DisplayStatus = Shown
+            MessageManager.Clear()
+        End Try
     End Sub
 
 End Class
