@@ -113,13 +113,21 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const poweruptoEnum As Integer = 0
 
     ' First used in DBCustom_Mod.6.vb.
-    Friend Const DBLoss As Integer = 0
+    ' DBLoss: the additional losses' library section (dbFieldTypes.dbFieldCustomFittingLoss, as
+    ' dbInputDataType.dbAllJunctionLossCstmFitLoss). DBMaster and DBLibFromModel are compared with a
+    ' source type (ReadAddLosses' read-only items) and with a category (the cost readers): DBLibFromModel
+    ' is 3 both ways, the other source type the insulation reader makes read-only (ReadInsulationNames)
+    ' and the category read encrypted (MeansCostData, as SetInternalFields reads it). DBMaster: a guess.
+    Friend Const DBLoss As Integer = 20
     Friend Const DBMaster As Integer = 1
-    Friend Const DBLibFromModel As Integer = 2
-    Friend Const DBAddLossCost As Integer = 3
-    Friend Const DBEnergyCosts As Integer = 4
+    Friend Const DBLibFromModel As Integer = 3
+    ' The cost sections each reader then finds (CostMgr: ReadAllAddLossCosts 13, ReadAllEnergyCosts 15,
+    ' ReadAllJctCosts 11; ReadPipeMaterialCosts tests its own 12 by number). DBEnergyFromModel, compared
+    ' with a library's category, is the energy cost category 5 (dbcategoryEnum.dbcategoryEnergyCost).
+    Friend Const DBAddLossCost As Integer = 13
+    Friend Const DBEnergyCosts As Integer = 15
     Friend Const DBEnergyFromModel As Integer = 5
-    Friend Const DBJctCosts As Integer = 6
+    Friend Const DBJctCosts As Integer = 11
 
     ' First used in ControlValve.9.vb. The control valve's LossType (ControlValve.2.vb:105-123):
     ' 0 Cv and 7 Kv with a full-open xT (a Kv rate is converted to Cv, ControlValve.9.vb:603),
@@ -418,11 +426,16 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const COND_LE As Integer = 2
     Friend Const COND_E As Integer = 3
     Friend Const COND_GE As Integer = 4
-    Friend Const InputAndOutput As Integer = 5
-    Friend Const TransientVRImage As Integer = 6
-    Friend Const TransientListBoxs As Integer = 7
-    Friend Const InputOnly As Integer = 8
-    Friend Const DoesNotExist As Integer = 9
+    ' The Visual Report modes: InOutType indexes VisualOutput's per-mode arrays, 0 Input, 1 Steady
+    ' Output, 2 Transient Output (Graphics.VRModeEnum; the control window tests InOutType = 1 for
+    ' summary output and 2 for transient), and CurrentVRImage takes InOutType (BTN_Show_Click).
+    Friend Const InputAndOutput As Integer = 1
+    Friend Const TransientVRImage As Integer = 2
+    Friend Const TransientListBoxs As Integer = 2
+    Friend Const InputOnly As Integer = 0
+    ' OutputData.IsThereOutput's "no output" value: results are deleted by setting it to 0
+    ' (SolveMod.52.vb), and callers test "IsThereOutput = 0" for none (GraphData_Form.9.vb).
+    Friend Const DoesNotExist As Integer = 0
     Friend Const DefaultComplexity As Integer = 10
     Friend Const DBC_VisualReport As Integer = 11
 
