@@ -411,7 +411,7 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Pipe_Cls.20.vb.</summary>
     Public Enum layerDisplayEnum
-        LayerBoth
+        LayerBoth = 5 ' a new pipe is shown: ShowOnWorkspace 5 (Pipe_Cls.11.vb:517), as a new junction (JunctionCommon.10.vb:339)
     End Enum
     ''' <summary>Used in SolveMod.85.VB.</summary>
     Public Enum LossType

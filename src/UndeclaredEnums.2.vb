@@ -69,12 +69,12 @@ Friend Enum ValveTypeSetting
     Cpdv
 End Enum
 
-''' <summary>How a pipe is shown in output (Pipe_Cls.15.vb). Numbers: guess, in order of use.</summary>
+''' <summary>How a pipe is shown in output (Pipe_Cls.15.vb). ShowInOutput: -1 shown, 0 not shown (Pipe_Cls.11.vb:523-527).</summary>
 Friend Enum PipeOutput
-    DefineForMLE
-    ShowPipeInOutput
-    ShowPipeZeroFlow
-    HidePipeInOutput
+    DefineForMLE = 1 ' Guessed: no such value is stored
+    ShowPipeInOutput = -1
+    ShowPipeZeroFlow = 2 ' Guessed: no such value is stored
+    HidePipeInOutput = 0
 End Enum
 
 ''' <summary>Pipe label texts that can be shown on the workspace (Pipe_Cls.25.vb). Numbers: guess, in order of use.</summary>

@@ -159,7 +159,7 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eModelDataIDs
-    [Type]
+    [Type] = 102 ' the pump's model-data codes (Pump.24.vb jctpumplistItems; the list Pump.13.vb:20-65 passes): the cases run in that order, Type 102 (pump type) to NominalNPSH 129
     CurrentConfig
     ConfigName
     DesignFlowHead
@@ -195,7 +195,7 @@ Public Enum eModelDataIDs
     VapPMethod
     VapPUserAborB
     VapPUserC
-    NumPumps
+    NumPumps = 140 ' jctpumplistNumParallelPumps; then ImpellerSize 141 ... ShutoffFlow 149 (second event)
     ImpellerSize
     UseTransient
     FlowPressureActivationList
@@ -205,19 +205,19 @@ Public Enum eModelDataIDs
     AbsoluteTime
     ActivationFlow
     ShutoffFlow
-    CrackingPressure
-    ClosingPressure
-    PctSpeedProduced
-    QResetDelay
-    IntegralCheckValve
+    CrackingPressure = 210 ' Guessed: no case body; numbered past the pump's codes
+    ClosingPressure = 211 ' Guessed: no case body; numbered past the pump's codes
+    PctSpeedProduced = 212 ' Guessed: no case body; numbered past the pump's codes
+    QResetDelay = 213 ' Guessed: no case body; numbered past the pump's codes
+    IntegralCheckValve = 150 ' jctpumplistCheckValve; UserPropEditorPressureTypeName 151 (StagStaticRise, "Added Pressure Type")
     UserPropEditorPressureTypeName
-    ControlPressureStagnation
-    ControlIDText
+    ControlPressureStagnation = 214 ' Guessed: no case body; numbered past the pump's codes
+    ControlIDText = 152 ' jctpumpListControlSetting ("Control Discharge"); SlurryDerateType 154, SlurryEffDeratingType 155 ("Slurry Derating Method", "Efficiency Derating")
     ControlUserFunc
     SlurryDerateType
     SlurryEffDeratingType
-    SlurryEffDeratingOtherValue
-    SubmergedPump
+    SlurryEffDeratingOtherValue = 215 ' Guessed: no case body; numbered past the pump's codes
+    SubmergedPump = 156 ' jctpumplistSubmergedPump; Inertia 161, RatedSpeed 162, TransientModel 163, FourQuadResolution 164, BackwardsRotationAllowed 165
     UsePresetOperatingData
     DesignEfficiency
     DesignEfficiencyUserValue
@@ -227,56 +227,56 @@ Public Enum eModelDataIDs
     TransientModel
     FourQuadResolution
     BackwardsRotationAllowed
-    WaterPumpEquationType
-    NPSHWaterEquationType
-    FourQuadPartLoadHead
-    FourQuadPartLoadFlow
-    FourQuadPartLoadPwr
-    UserPumpCH
+    WaterPumpEquationType = 216 ' Guessed: no case body; numbered past the pump's codes
+    NPSHWaterEquationType = 217 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadHead = 218 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadFlow = 219 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadPwr = 220 ' Guessed: no case body; numbered past the pump's codes
+    UserPumpCH = 166 ' jctpumplistUserPumpCH; CQ 167, CE 168, FourQuadRatedConditions 169
     UserPumpCQ
     UserPumpCE
     FourQuadRatedConditions
-    CalcNPSHA
-    NeedToCalcNPSHNui
-    QMinPOR
-    QMaxPOR
-    PORCurveFitUserSourceType
+    CalcNPSHA = 221 ' Guessed: no case body; numbered past the pump's codes
+    NeedToCalcNPSHNui = 222 ' Guessed: no case body; numbered past the pump's codes
+    QMinPOR = 223 ' Guessed: no case body; numbered past the pump's codes
+    QMaxPOR = 224 ' Guessed: no case body; numbered past the pump's codes
+    PORCurveFitUserSourceType = 173 ' jctpumplistPORSource ("POR Settings")
     PORUserPORCorrectionLow
     PORUserPORCorrectionHigh
-    AORFlowLowData
-    AORLowFlowLimitData
-    AORFlowHighData
+    AORFlowLowData = 225 ' Guessed: no case body; numbered past the pump's codes
+    AORLowFlowLimitData = 226 ' Guessed: no case body; numbered past the pump's codes
+    AORFlowHighData = 176 ' jctpumplistAORSource ("AOR Settings": every AOR limit)
     AORUserSpeedCurveLow
     AORUserSpeedCurveHigh
     NPSHData
     PumpXYCurvePor
-    MinPumpSpeed
-    PumpMM_Available
-    PipingGroup
-    PipingGroupOrientation
-    PumpCategory
+    MinPumpSpeed = 182
+    PumpMM_Available = 227 ' Guessed: no case body; numbered past the pump's codes
+    PipingGroup = 183
+    PipingGroupOrientation = 228 ' Guessed: no case body; numbered past the pump's codes
+    PumpCategory = 184 ' then UpstreamJctForTakeoffflow 185 (PumpBleedLinking), PDAccHead 186
     UpstreamJctForTakeoffflow
     PDAccHead
-    PD_FlowrateType
-    PD_UserDefinedFlowRate
-    PD_ExhaustProcessFluid
-    PD_ExhaustVaporPressure
-    PD_BypassReliefValveSetPressure
-    TransientModelNoYes
+    PD_FlowrateType = 229 ' Guessed: no case body; numbered past the pump's codes
+    PD_UserDefinedFlowRate = 230 ' Guessed: no case body; numbered past the pump's codes
+    PD_ExhaustProcessFluid = 231 ' Guessed: no case body; numbered past the pump's codes
+    PD_ExhaustVaporPressure = 232 ' Guessed: no case body; numbered past the pump's codes
+    PD_BypassReliefValveSetPressure = 233 ' Guessed: no case body; numbered past the pump's codes
+    TransientModelNoYes = 188 ' jctpumplistPerformanceCurveUsed; TransientTypeText 189 (TransientType)
     TransientTypeText
-    NetPositiveSuctionHead
-    NetPositiveSuctionHeadAtUserQPercent
-    FourQuadEndFullFlowOrHead
-    CalculatedUserPumpNPSHr
-    FlowrateText
-    Bore
-    Stroke
-    RodLength
-    Heads
-    PD_ClearanceVolumePercent
-    PD_CrankEndClearanceVolumePercent
-    RPM
-    PDDeliveredHead
+    NetPositiveSuctionHead = 234 ' Guessed: no case body; numbered past the pump's codes
+    NetPositiveSuctionHeadAtUserQPercent = 235 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadEndFullFlowOrHead = 236 ' Guessed: no case body; numbered past the pump's codes
+    CalculatedUserPumpNPSHr = 237 ' Guessed: no case body; numbered past the pump's codes
+    FlowrateText = 238 ' Guessed: no case body; numbered past the pump's codes
+    Bore = 239 ' Guessed: no case body; numbered past the pump's codes
+    Stroke = 240 ' Guessed: no case body; numbered past the pump's codes
+    RodLength = 241 ' Guessed: no case body; numbered past the pump's codes
+    Heads = 242 ' Guessed: no case body; numbered past the pump's codes
+    PD_ClearanceVolumePercent = 243 ' Guessed: no case body; numbered past the pump's codes
+    PD_CrankEndClearanceVolumePercent = 244 ' Guessed: no case body; numbered past the pump's codes
+    RPM = 190 ' jctpumplistPDFlowRateType
+    PDDeliveredHead = 197 ' jctpumplistRefInletConditions ("Reference Inlet Conditions")
     PD_CylinderDesignMaxSpeed
     PD_CylinderDesignMaxHead
     PD_CylinderDesignMaxSpeedRatio
@@ -284,7 +284,7 @@ Public Enum eModelDataIDs
     PD_BypassPipeSizeUnits
     PD_BypassPipeLength
     PD_BypassPipeLengthUnits
-    TransientPumpSystemProperties
+    TransientPumpSystemProperties = 208 ' jctpumplistPDRecipCompressorSettings
 End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
@@ -5634,8 +5634,8 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
 Public Enum ShowPipeOnWsp
-    HideBasic
-    ShowBasic
+    HideBasic = 0 ' ShowOnWorkspace: 0 not shown, 5 shown (Pipe_Cls.11.vb:514-518)
+    ShowBasic = 5
 End Enum
 
 ''' <summary>Used in Optimization_Mod.9.vb.</summary>
