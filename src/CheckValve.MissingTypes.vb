@@ -66,9 +66,9 @@ Partial Class CheckValve
     End Enum
     ''' <summary>Used in CheckValve.5.vb.</summary>
     Public Enum checkvalveTransientSpecialCondition
-        NA
-        None
-        IgnoreTransient
-        InfinitePipe
+        NA = -1 ' TransientSpecialCondition: -1 N/A, 0 none, 1 ignore, 2 infinite pipe (AssignedPressure.vb:2050-2058)
+        None = 0
+        IgnoreTransient = 1
+        InfinitePipe = 2
     End Enum
 End Class

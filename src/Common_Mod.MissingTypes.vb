@@ -5,8 +5,8 @@
 Partial Module Common_Mod
     ''' <summary>Used in Scenario.22.vb.</summary>
     Public Enum runmodenum
-        runmodsteady
-        runmodtransient
-        runmodsstransient
+        runmodsteady = 1 ' ScenarioAnalysisType 1 steady, 2 transient (Scenario.22.vb:876-884, Scenario.17.vb:416-419), as analysisTypeEnum
+        runmodtransient = 2
+        runmodsstransient = 3
     End Enum
 End Module

@@ -169,8 +169,8 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
     Public Enum MixtureFractionEnum
-        MassFractionType
-        MoleFractionType
+        MassFractionType = 1 ' FractionUnitsType 1 mass, 2 mole, as MixtureFractionUnits (AS_Fluid_GasUC.2.vb:204-206)
+        MoleFractionType = 2
     End Enum
     ''' <summary>Used in Start_Form.vb.</summary>
     Public Enum OptParametersEnum

@@ -281,9 +281,9 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in GSCMgr_Form.3.vb.</summary>
     Public Enum gscOperatorEnum
-        gscOperationEQ
-        gscOperationGE
-        gscOperationLE
+        gscOperationEQ = 2 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342), as GSCGoalOperator
+        gscOperationGE = 1
+        gscOperationLE = 3
     End Enum
     ''' <summary>Used in SOLVMOD2.13.vb.</summary>
     Public Enum HeatRateFlowTypeEmum
@@ -684,8 +684,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Branch_Form.6.vb.</summary>
     Public Enum TriStateConstants
-        TriTrue
-        TriFalse
+        TriTrue = -1 ' HighlightOn is a Boolean (Valve_Form.17.vb:57): True -1, False 0
+        TriFalse = 0
     End Enum
     ''' <summary>Used in HeatExchanger.5.vb.</summary>
     Public Enum TSpecialConditionEnum

@@ -603,7 +603,7 @@ Friend NotInheritable Class DXApplication
     Private Sub New()
     End Sub
     Public Enum UseMethod
-        USESYMBOLS
+        USESYMBOLS = -1 ' UseFlowSymbols is True (-1) by default (ComponentData.11.vb:289, UserOptions_Form.7.vb:726)
     End Enum
 End Class
 

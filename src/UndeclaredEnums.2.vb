@@ -92,15 +92,15 @@ Friend Enum GcfgSubTypeEnum
     SubTypeFittingLoss
 End Enum
 
-''' <summary>Whether a graph annotation shows in all scenarios. Numbers: guess.</summary>
+''' <summary>Whether a graph annotation shows in all scenarios.</summary>
 Friend Enum AllScenarios
     None = 0
-    All = 1
+    All = -1 ' ShowInAllScenarios -1 shows "All" (AnnotationMgr_Form.vb:170, 419)
 End Enum
 
-''' <summary>Pipe link state (Optimization_Mod.17.vb). Number: guess.</summary>
+''' <summary>Pipe link state (Optimization_Mod.17.vb).</summary>
 Friend Enum PN
-    pnLinked = 1
+    pnLinked = -1 ' LinkData: > 0 the pipe it links to, -1 a link group's own pipe (DuplicateSpecial_Form.vb:303, Workspace_Mod.vb:535)
 End Enum
 
 ''' <summary>State of a layer node's pencil icon. Numbers: guess.</summary>

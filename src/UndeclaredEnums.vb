@@ -2630,13 +2630,13 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eOoperatingRegionSourceType
-    eUnDefined
-    eUserSpecified
+    eUnDefined = -1 ' PORSourceType: -1 not specified, 0 user, 1-4 HI 9.6.3, 610 API 610 (Pump.10.vb:702-716; PumpConfig.vb:188)
+    eUserSpecified = 0
     eHI963_ns_lt_4500
     eHI963_4500_lt_ns_lt_7000
     eHI963_7000_lt_ns_lt_10000
     eHI963_ns_gt_10000
-    eAPI610Operating
+    eAPI610Operating = 610
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -2988,12 +2988,13 @@ Public Enum specialConditionEnum
     ' Guessed: no code shows these codes (the numbers they had).
     noflowAFT = 0
     DisconnectedJunction = 3
-    specialConditionNone = 7
-    specialConditionFailedClosed = 8
-    specialConditionFailedOpen = 9
     specialConditionLinestart = 10
     specialConditionFailingPressureBoundary = 11
-    specialConditionIgnoreRelief = 12
+    ' The relief valve's list (ReliefValve.12.vb:164-166): 0 none, 2 failed open, 5 ignore; 1 closed.
+    specialConditionNone = 0
+    specialConditionFailedClosed = 1
+    specialConditionFailedOpen = 2
+    specialConditionIgnoreRelief = 5
     GSA = 16
     PMP_Off = 17
     SpecialConditionXTSPRV = 18
@@ -3003,15 +3004,16 @@ End Enum
 Public Enum optimizeflagEnum
     optFixed
     optLinked
-    JctDoNotIncludeCost
-    JctJustReportCost
-    JctIncludeSizingAndCost
-    optimizeflagNone
-    optimizeflagReportOnly
-    optimizeflagOnlyCategory
-    optimizeNone
-    optimizeCostReportOnly
-    optimizeAll
+    ' A junction's cost option: 0 not included, 2 cost report only, 3 all (Orifice_Form.4.vb:53-60; optlevelEnum).
+    JctDoNotIncludeCost = 0
+    JctJustReportCost = 2
+    JctIncludeSizingAndCost = 3
+    optimizeflagNone = 0
+    optimizeflagReportOnly = 2
+    optimizeflagOnlyCategory = 3
+    optimizeNone = 0
+    optimizeCostReportOnly = 2
+    optimizeAll = 3
 End Enum
 
 ''' <summary>Used in Bookmark.vb, DBCreate_Cost_Form.7.vb, DiagramTreeNodeDetailItem.vb and 1 more.</summary>
@@ -3452,8 +3454,8 @@ Public Enum CSTMTransient
     SINGLEEVENT
     PERIODICDUALEVENT
     SEQUANTIALDUALEVENT
-    None
-    IgnoreData
+    None = 0 ' TransientSpecialCondition: 0 none, 1 ignore (AssignedPressure.vb:2050-2054); AbsoluteTime above is 0-3 (ControlValve_Form.3.vb:278-284)
+    IgnoreData = 1
 End Enum
 
 ''' <summary>Used in GraphList_Form.3.vb, MDI_Form.23.vb, Tank_Form.8.vb.</summary>
@@ -3947,10 +3949,10 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eTransientSpecialConditionType
-    SCUndefined
-    SCNone
-    SCIgnoreTransient
-    SCInfinitePipe
+    SCUndefined = -1 ' TransientSpecialCondition: -1 N/A, 0 none, 1 ignore, 2 infinite pipe (AssignedPressure.vb:2050-2058)
+    SCNone = 0
+    SCIgnoreTransient = 1
+    SCInfinitePipe = 2
 End Enum
 
 ''' <summary>Used in Output_Mod.7.vb.</summary>
@@ -4254,8 +4256,8 @@ End Enum
 
 ''' <summary>Used in Dialog_Mod.2.vb.</summary>
 Public Enum ModelYesNoCancelEnum
-    modelNo
-    modelYes
+    modelNo = 0 ' SaveLastScenario: -1 yes, 0 no (UserOptions_Form.3.vb:704-707)
+    modelYes = -1
 End Enum
 
 ''' <summary>Used in TransientOutputFile_Cls.vb.</summary>
@@ -4427,8 +4429,8 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.vb.</summary>
 Public Enum ColorCodeByPipeGroup
-    CodeOff
-    CodeAll
+    CodeOff = 0 ' WorkspacePipeLinkColorMode: 0 off, -1 all (Workspace_Mod.vb:520-529, PrimaryWindowTools.4.vb:59-64)
+    CodeAll = -1
 End Enum
 
 ''' <summary>Used in Solver3.vb.</summary>
@@ -5341,8 +5343,8 @@ End Enum
 
 ''' <summary>Used in TransientOutputFile.5.vb.</summary>
 Public Enum projectFluidEnum
-    projectFluidRP
-    projectFluidCP
+    projectFluidRP = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.2.vb:290-307)
+    projectFluidCP = 6
 End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
@@ -5804,7 +5806,7 @@ End Enum
 
 ''' <summary>Used in Pump.14.vb.</summary>
 Public Enum PORSourceTypes
-    Not_Defined
+    Not_Defined = -1 ' PORSourceType -1 "Not Specified" (Pump.10.vb:703-704)
 End Enum
 
 ''' <summary>Used in Output_Mod.5.vb, Pipe_Cls.21.vb.</summary>
@@ -5825,8 +5827,8 @@ End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum OpTypeEnum
-    OpMinEL
-    OpMaxGT
+    OpMinEL = 3 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342): EL is <=, GT is >=
+    OpMaxGT = 1
 End Enum
 
 ''' <summary>Used in Start_Form.vb.</summary>
@@ -5955,8 +5957,8 @@ End Enum
 
 ''' <summary>Used in TransientOutputFile.7.vb.</summary>
 Public Enum FluidDataSource
-    Library
-    Refrigerants
+    Library = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.2.vb:290-307)
+    Refrigerants = 6
 End Enum
 
 ''' <summary>Used in SOLVMOD2.29.vb.</summary>
