@@ -266,10 +266,10 @@ Friend NotInheritable Class SolveInfoClass
     Private Sub New()
     End Sub
     Public Enum FlowToleranceType
-        RelativeFlowOnly
-        AbsoluteFlowOnly
-        Either
-        Both
+        RelativeFlowOnly = 1 ' FlowType: 0 absolute, 1 relative, 2 either, 3 both (AS_ToleranceUC.vb:552-559)
+        AbsoluteFlowOnly = 0
+        Either = 2
+        Both = 3
     End Enum
     Public Enum RelaxationTypeEnum
         AutomaticRelaxation

@@ -1389,29 +1389,31 @@ End Enum
 
 ''' <summary>Used in SolveMod.45.vb.</summary>
 Public Enum SolutionDataClass
-    FLOW_ABS_CHANGE
-    FLOW_REL_CHANGE
-    FLOW_ABS_OR_REL_CHANGE
-    FLOW_ABS_AND_REL_CHANGE
-    PRESS_ABS_CHANGE
-    PRESS_REL_CHANGE
-    PRESS_ABS_OR_REL_CHANGE
-    PRESS_ABS_AND_REL_CHANGE
-    TE_ABS_CHANGE
-    TE_REL_CHANGE
-    TE_ABS_OR_REL_CHANGE
-    TE_ABS_AND_REL_CHANGE
-    CONC_ABS_CHANGE
-    CONC_REL_CHANGE
-    CONC_ABS_OR_REL_CHANGE
-    CONC_ABS_AND_REL_CHANGE
-    RELAXATION_AUTOMATIC
-    METHOD_MACH_INCREMENT_MARCH
-    METHOD_LENGTH_INCREMENT_MARCH
-    METHOD_MACH_WITH_LENGTH_LIMIT
-    METHOD_LENGTH_WITH_MACH_LIMIT
-    METHOD_LUMPED_ADIABATIC
-    METHOD_LUMPED_ISOTHERMAL
+    ' Tolerance types 0 absolute, 1 relative, 2 either, 3 both (AS_ToleranceUC.vb:498-580); relaxation 0
+    ' automatic, 1 fixed (AS_IterationsUC.vb:517-519); methods the stored 2-7 (SolutionMethodEnum's comment).
+    FLOW_ABS_CHANGE = 0
+    FLOW_REL_CHANGE = 1
+    FLOW_ABS_OR_REL_CHANGE = 2
+    FLOW_ABS_AND_REL_CHANGE = 3
+    PRESS_ABS_CHANGE = 0
+    PRESS_REL_CHANGE = 1
+    PRESS_ABS_OR_REL_CHANGE = 2
+    PRESS_ABS_AND_REL_CHANGE = 3
+    TE_ABS_CHANGE = 0
+    TE_REL_CHANGE = 1
+    TE_ABS_OR_REL_CHANGE = 2
+    TE_ABS_AND_REL_CHANGE = 3
+    CONC_ABS_CHANGE = 0
+    CONC_REL_CHANGE = 1
+    CONC_ABS_OR_REL_CHANGE = 2
+    CONC_ABS_AND_REL_CHANGE = 3
+    RELAXATION_AUTOMATIC = 0
+    METHOD_MACH_INCREMENT_MARCH = 2
+    METHOD_LENGTH_INCREMENT_MARCH = 3
+    METHOD_MACH_WITH_LENGTH_LIMIT = 4
+    METHOD_LENGTH_WITH_MACH_LIMIT = 5
+    METHOD_LUMPED_ADIABATIC = 6
+    METHOD_LUMPED_ISOTHERMAL = 7
 End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
@@ -2495,16 +2497,18 @@ End Enum
 
 ''' <summary>Used in SolveMod.90.vb.</summary>
 Public Enum SolutionStatusEnum
-    PipeIsBad
-    BeforeSecondJctSolved
-    SecondJctSolved
-    JctIsBad
+    PipeIsBad = 8 ' SolutionStatus 0 solved, 8 a closed leg with no pressures, set on its pipes and junction (SolveMod.63.vb:444-614; SolveMod.36.vb:444-486)
+    BeforeSecondJctSolved = 1 ' Guessed
+    SecondJctSolved = 2 ' Guessed
+    JctIsBad = 8
 End Enum
 
 ''' <summary>Used in GSCGoal.vb, SolveMod.78.vb.</summary>
 Public Enum PumpControlTypeEnum
-    ConstantFlow
-    SpeedControl
+    ' The pump's ControlType, PumpCtrlTypeEnum's 0-6 (0 none: the speed runs, 1 volume flow, 2 mass flow,
+    ' 3/4 discharge, 5/6 suction), in the order SolveMod.86.vb:362-443 (diaPumpCtrl) takes them.
+    ConstantFlow = 0
+    SpeedControl = 0
     FlowControl
     FlowControlAtReversedPumps
     DischargePressureControl
@@ -2621,11 +2625,13 @@ End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum ecPumpTypeEnum
-    givenQ
-    BestEffPt
-    UsePumpCurves
-    FixedPressureRise
-    FixedHeadRise
+    ' PumpType, PumpTypeEnum's: 0 curve, 1 volume flow, 2 mass flow (the "assigned flow" pumps, GSCGoal.vb:918-920),
+    ' 3 fixed head rise, 4 fixed pressure rise.
+    givenQ = 1
+    BestEffPt = 2
+    UsePumpCurves = 0
+    FixedPressureRise = 4
+    FixedHeadRise = 3
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
@@ -6317,9 +6323,9 @@ End Enum
 
 ''' <summary>Used in AS_SolutionMethodUC.4.vb, ComponentData.11.vb.</summary>
 Public Enum relaxationtypeEnum
-    relaxationtypeDefault
-    AutomaticRelax
-    FixedRelax
+    relaxationtypeDefault = 0 ' RelaxationType: 0 automatic, 1 fixed (AS_SolutionMethodUC.3.vb:243-252, AS_IterationsUC.vb:517-519)
+    AutomaticRelax = 0
+    FixedRelax = 1
 End Enum
 
 ''' <summary>Used in SOLVMOD2.12.vb, SOLVMOD2.5.vb.</summary>
