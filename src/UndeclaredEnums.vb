@@ -1834,8 +1834,8 @@ End Enum
 
 ''' <summary>Used in AreaChange.vb.</summary>
 Public Enum iTransitionOption
-    transContraction
-    transExpansion
+    transContraction = 2 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.4.vb:21-24), as ExpandContractTypeEnum
+    transExpansion = 1
 End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
@@ -2257,9 +2257,9 @@ End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
 Public Enum ExpandContractTypeEnum
-    juncExpansion
-    juncContraction
-    juncXXExpandContract
+    juncExpansion = 1 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.4.vb:21-24), 0 none (custom data, AreaChange.frm.vb:74)
+    juncContraction = 2
+    juncXXExpandContract = 0
 End Enum
 
 ''' <summary>Used in SolverLegObject.vb.</summary>
@@ -2671,8 +2671,8 @@ End Enum
 
 ''' <summary>Used in Pump.22.vb, SOLVMOD2.26.vb.</summary>
 Public Enum StagnationEnum
-    USE_STATIC
-    USE_STAGNATION
+    USE_STATIC = 1 ' the pump's Stagnation: 0 stagnation, 1 static pressure rise (Pump.17.vb:181-185; Pump.11.vb UserPropEditorPressureTypeName)
+    USE_STAGNATION = 0
     TotalTemp
 End Enum
 
@@ -3726,11 +3726,13 @@ End Enum
 
 ''' <summary>Used in SolveMod.35.vb.</summary>
 Public Enum HTCorrelationEnum
-    DittuBoelter
-    Gnielski
-    ChurchillBern
-    ChurchillChu_Horizontal
-    ChurchillChu_Vertical
+    ' Internal convection (HTResistance(1)): pipeIntConvectionEnum, 0 Dittus-Boelter, 1 Gnielinski; external
+    ' (HTResistance(6)): pipeExtConvectionEnum, 0 forced, 1 free horizontal, 2 free vertical.
+    DittuBoelter = 0
+    Gnielski = 1
+    ChurchillBern = 0
+    ChurchillChu_Horizontal = 1
+    ChurchillChu_Vertical = 2
 End Enum
 
 ''' <summary>Used in Junction_Mod.13.vb.</summary>
@@ -6211,10 +6213,10 @@ End Enum
 
 ''' <summary>Used in AS_EnvironmentalProperties_GasUC.vb, Output_Mod.3.vb.</summary>
 Public Enum AccelerationSourceEnum
-    LinearAcceleration
-    RotationalAcceleration
-    accel_gravitational
-    accel_rotational
+    LinearAcceleration = 0 ' AccelerationSource: 0 gravitational, 1 rotational (AS_Fluid_GasUC.2.vb:291-294), as acceleration
+    RotationalAcceleration = 1
+    accel_gravitational = 0
+    accel_rotational = 1
 End Enum
 
 ''' <summary>Used in Tank_Form.7.vb.</summary>
@@ -6289,7 +6291,7 @@ Public Enum pumpFlowTypeEnum
     LINEAR
     MASSFLOW
     PumpFlowTypeMass
-    Volume
+    Volume = 0 ' RunoutFlowType: ParameterData.FlowType, 0 volume (FLOWTYPE_VOL_FLOW), 1 mass (Pump_Form.6.vb:222)
 End Enum
 
 ''' <summary>Used in SolveMod.67.vb.</summary>
