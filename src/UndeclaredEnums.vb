@@ -1824,12 +1824,15 @@ End Enum
 
 ''' <summary>Used in Junction_Mod.8.vb.</summary>
 Public Enum BaseAreaSelectEnum
-    baseAreaUpPipe
-    baseAreaDownPipeReduced
-    baseAreaUpPipeReduced
-    baseAreaDownPipe
-    baseAreaUserArea
-    baseAreaUserDiam
+    ' The junction's base area type, BaseAreaTypeEnum's (first commit): 0 upstream, 1 downstream,
+    ' 2 user area, 3 user diameter, 4 upstream reduced, 5 downstream reduced (the last, as
+    ' LoadUserBaseAreaTypes' loop, Junction_Mod.8.vb:94, needs).
+    baseAreaUpPipe = 0
+    baseAreaDownPipeReduced = 5
+    baseAreaUpPipeReduced = 4
+    baseAreaDownPipe = 1
+    baseAreaUserArea = 2
+    baseAreaUserDiam = 3
 End Enum
 
 ''' <summary>Used in AreaChange.vb.</summary>
@@ -4745,9 +4748,9 @@ End Enum
 
 ''' <summary>Used in SolveMod.8.vb.</summary>
 Public Enum ValvesumEnum
-    valvesumCV
-    valvesumReqCapacity
-    valvesumCStar
+    valvesumCV = 7 ' GetValveSumOutputVars' codes, valvesumOutputEnum's (7 Cv; SolveMod.62.vb:89 passes 4 for the pressure drop)
+    valvesumReqCapacity = 10 ' taken as the valve's flow area (SolveMod.8.vb:65-70): valvesumArea
+    valvesumCStar = 32 ' Guessed: no valve summary code of this name; numbered past valvesumOutputEnum's
 End Enum
 
 ''' <summary>Used in Solver3.vb.</summary>
@@ -5393,8 +5396,8 @@ End Enum
 Public Enum ObjTypes
     objtypePipe
     objtypeJct
-    Branch
-    BranchPump
+    Branch = 1 ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331): BRANCH 1, PUMP 17 (the JctPump list)
+    BranchPump = 17
 End Enum
 
 ''' <summary>Used in Valve_Cls.vb.</summary>
@@ -6260,14 +6263,14 @@ End Enum
 
 ''' <summary>Used in Bend_Form.7.vb, HeatExchanger.11.vb, Pipe_Cls.5.vb and 1 more.</summary>
 Public Enum roughnessTypeEnum
-    rtABSOLUTE
-    rtRELATIVE
-    rtCHW
-    rtFF
-    rtFRICTIONLESS
-    rtASBESTOS
-    rtGLASS
-    rtCONSTANT_RESISTANCE
+    rtABSOLUTE = 0 ' the stored roughness codes, as Pipe_Cls.RoughnessTypeEnum (Pipe_Cls.RoughnessType.vb)
+    rtRELATIVE = 1
+    rtCHW = 3
+    rtFF = 4
+    rtFRICTIONLESS = 7
+    rtASBESTOS = 5
+    rtGLASS = 6
+    rtCONSTANT_RESISTANCE = 10
     Roughness_Table = 3 ' Hazen-Williams: the fitting tables take the pipe's C where RoughnessType is 3 (Valve_Cls_A.vb, Valve.10.vb)
     roughnessTypeADIP = 3
     UserEquivSandRough = 10
@@ -7280,7 +7283,7 @@ End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
 Public Enum FluidPropertyCalcTypeEnum
-    fluidPropertyConductivity
+    fluidPropertyConductivity = 3 ' fluidPropertyTypeEnum's, as the lines beside it pass (DBManage_Fluid_Form.vb:1223, 1348)
 End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.3.vb, RefProp.vb.</summary>
