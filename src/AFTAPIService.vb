@@ -569,8 +569,9 @@ Partial Module AFTAPI
             End Select
 
             ' Only chngerrParamConflict is turned into a message. It never replaces an earlier
-            ' message, so for a unitless parameter the units warning is what gets reported.
-            If ChangeObjError = ComponentData.ChangeObjErrorEnum.chngerrParamConflict AndAlso String.IsNullOrEmpty(ParamInfo.ParamError) Then
+            ' message ("None" is no message, APIParameterInfo), so for a unitless parameter the
+            ' units warning is what gets reported.
+            If ChangeObjError = ComponentData.ChangeObjErrorEnum.chngerrParamConflict AndAlso ParamInfo.ParamError = "None" Then
                 ParamInfo.ParamError = "The given parameter and object combination was unable to accept the value due to incompatible " & If(ParamType = ObjectType.Pipe, "Pipe", "Junction") & " configuration."
             End If
 
