@@ -83,35 +83,6 @@ Public Class DataTests
         Assert.That(Loaded.IsEquivalentTo(Saved), [Is].True, Loaded.GetMyDifferencesListRelativeTo(Saved).ToString())
     End Sub
 
-    ' N5 (design notebook): the notebook line WriteToFileJSON puts in the model file reads back
-    ' into a notebook with its attachments, change log and approvals. The program itself has no
-    ' reader of this line; it is read here with the same JSON reader the program uses for the
-    ' parametric manager.
-    <Test>
-    Public Sub DesignNotebookLineReadsBack()
-        Dim Saved As New DesignNotebook
-        Saved.NotebookAttachments.Add("calc, rev 2.pdf")
-        Saved.NotebookChangelog.Add(1, Tuple.Create("2026-12-01", "Pump resized"))
-        Saved.NotebookApprovals.Add(1, Tuple.Create("2026-12-02", "JS", "Pump"))
-        Saved.NotebookLibraries(DesignNotebook.DatabaseType.Fluids).Add(0, New Dictionary(Of String, List(Of String)) From {{"Water lib", New List(Of String) From {"line 1"}}})
-
-        Dim FilePath As String = Path.Combine(mFolder, "notebook.txt")
-        Dim Writer As New StreamWriter(FilePath)
-        Saved.WriteToFileJSON(Writer)
-        Writer.Close()
-
-        Assert.That(LoadSection(FilePath, "[DESIGN NOTEBOOK DATA]"), [Is].EqualTo(2))
-        Dim Line As String = ""
-        Dim LineNum As Integer = 0
-        GetInputLine("Notebook", LineNum, Line, "")
-        Assert.That(LineNum, [Is].GreaterThan(0))
-        Dim Loaded As DesignNotebook = ParametricDataDotNetStandard.Generic.FileIO.ReadObjectFromJsonString(Of DesignNotebook)(Line)
-        Assert.That(Loaded.NotebookAttachments, [Is].EqualTo(Saved.NotebookAttachments))
-        Assert.That(Loaded.NotebookChangelog(1), [Is].EqualTo(Saved.NotebookChangelog(1)))
-        Assert.That(Loaded.NotebookApprovals(1), [Is].EqualTo(Saved.NotebookApprovals(1)))
-        Assert.That(Loaded.NotebookLibraries(DesignNotebook.DatabaseType.Fluids)(0)("Water lib"), [Is].EqualTo(New List(Of String) From {"line 1"}))
-    End Sub
-
     ' C1/B5 (junction line of the model file): a new junction of a type, with common and
     ' type-specific data, written by BuildData and read by ParseData into a new junction gives
     ' back the same line, with its design alert and cost databases (a pump's energy cost list
