@@ -338,8 +338,8 @@ Friend NotInheritable Class ConstantsRevMod
     Private Sub New()
     End Sub
     Public Enum pipelegnumEnum
-        pipelegupstream
-        pipelegdown
+        pipelegupstream = 1 ' a junction's pipe slots PipeIndex(1), PipeIndex(2) (SolveMod.86.vb:177-181)
+        pipelegdown = 2
     End Enum
 End Class
 

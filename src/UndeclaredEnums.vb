@@ -494,16 +494,18 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
 Public Enum enumJunctionType
-    JctType_Tank = 101
-    JctType_FlowKnown = 102
-    JctType_PresKnown = 103
-    JctType_Branch = 104
-    JctType_Split_Counterflow = 105
-    JctType_ControlValve = 106
-    JctType_Valve_Crane = 107
-    JctType_Valve_Generic = 108
-    JctType_PRV = 109
-    JctType_PressureSafetyValve = 110
+    ' Compared with JctType (SOLVMOD2.26.vb:72-80, 131-165): JunctionTypeEnum's numbers, each case reading
+    ' its junction's own data (.JTank, .JFlowKnown, .JPresKnown, .JBranch; ReliefValveType for the relief valve).
+    JctType_Tank = 2
+    JctType_FlowKnown = 3
+    JctType_PresKnown = 4
+    JctType_Branch = 1
+    JctType_Split_Counterflow = 105 ' Guessed: no junction type of this name
+    JctType_ControlValve = 9
+    JctType_Valve_Crane = 8
+    JctType_Valve_Generic = 8
+    JctType_PRV = 109 ' Guessed: no junction type of this name
+    JctType_PressureSafetyValve = 21
 End Enum
 
 ''' <summary>Used in Optimization_Mod.8.vb.</summary>
@@ -971,8 +973,8 @@ End Enum
 
 ''' <summary>Used in SolveMod.11.vb.</summary>
 Public Enum FunctionalLocationEnum
-    GlobeLoss_K
-    ManufData_Kv
+    GlobeLoss_K = 1 ' valve LossType: 0 Cv, 1 K, 7 Kv (losstypeEnum; SolveMod.86.vb:176-199)
+    ManufData_Kv = 7
 End Enum
 
 ''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
@@ -1572,8 +1574,8 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb, SolveMod.86.vb.</summary>
 Public Enum JctEnd
-    JEND
-    IEND
+    JEND = 2 ' pipe ends as JctIndexAtPipeEnd reads them (1 upstream, 2 downstream); the choked pipe's downstream end for forward flow (SOLVMOD2.26.vb:92-111)
+    IEND = 1
 End Enum
 
 ''' <summary>Used in ExcelExportManager_Form.3.vb.</summary>
