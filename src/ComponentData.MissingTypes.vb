@@ -147,8 +147,10 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in SOLVMOD2.30.vb.</summary>
     Public Enum JunctionLossesType
-        KFACTOR
-        Cv
+        ' Valve LossType 0 Cv, 7 Kv (losstypeEnum): SonicFlowWithCvKv takes the first branch's value as the
+        ' Cv itself and converts the second's with Kv_To_Cv (SOLVMOD2.30.vb:58-98).
+        KFACTOR = 0
+        Cv = 7
         BrooksFlowRate
         GPSASTD787
     End Enum

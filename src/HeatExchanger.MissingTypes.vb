@@ -5,15 +5,18 @@
 Partial Class HeatExchanger
     ''' <summary>Used in SOLVMOD2.13.vb.</summary>
     Public Enum HeatModelType
-        FIXED_HEATRATE_PRIMARY_PIPE
-        SET_DISCHARGE_TEMP_PRIMARY
-        SET_DISCHARGE_TEMP_TOTAL_PRIMARY_PIPE
-        TEMPERATURE_RISE_PRIMARY_PIPE
-        ENTHALPY_RISE_PRIMARY_PIPE
-        FLOW_VARIATION_HEATRATE
-        CALCULATED_F_VALUE
-        SPECIFIED_U_VALUE
-        GEOMETRY_LINE
-        GEOMETRY_TUBE
+        ' HexType, HexEnum's (GlobalDeclarations.vb:2474; HeatExchanger.4.vb:149, 172): 0 heat rate, 7/8 controlled
+        ' discharge temperature static/stagnation, 10 temperature rise, 11 enthalpy rise, 12 variable heat rate;
+        ' the exchanger types 1-6 and 9 take the secondary flow (which name is which: Guessed).
+        FIXED_HEATRATE_PRIMARY_PIPE = 0
+        SET_DISCHARGE_TEMP_PRIMARY = 7
+        SET_DISCHARGE_TEMP_TOTAL_PRIMARY_PIPE = 8
+        TEMPERATURE_RISE_PRIMARY_PIPE = 10
+        ENTHALPY_RISE_PRIMARY_PIPE = 11
+        FLOW_VARIATION_HEATRATE = 12
+        CALCULATED_F_VALUE = 6
+        SPECIFIED_U_VALUE = 1
+        GEOMETRY_LINE = 2
+        GEOMETRY_TUBE = 9
     End Enum
 End Class
