@@ -582,7 +582,9 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SolveMod.30.vb.</summary>
     Public Enum scPipeSysStatEnum
-        scUserClosed
+        ' A junction's ModelStatus as the output shows it after 0 "Normal" (SolveMod.30.vb:118-133): 1 closed by user,
+        ' 3 closed by a junction and 4 a breached pipe carry no flow with 1 (SolveMod.46.vb:724-729), as Mod_StatEnum's 11-13 follow.
+        scUserClosed = 1
         scUserOpened
         scJunctionClosed
         scPIPEBreached

@@ -164,10 +164,12 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in ControlValve.3.vb, SolveMod.62.vb.</summary>
     Public Enum SpecialConditionEnum
-        isClosed
-        isOpen
-        isFixed
-        specialconOTempClosedValve
+        ' The control valve's special conditions (ControlValve.10.vb:155-168, SpecCondEnum): 0 none, 1 closed,
+        ' 2 fully open (no control), 6 fully open, never control.
+        isClosed = 1
+        isOpen = 2
+        isFixed = 6
+        specialconOTempClosedValve = 9 ' Guessed: no condition of this name; numbered past SpecCondEnum's
     End Enum
     ''' <summary>Used in SolveMod.6.vb.</summary>
     Public Enum specialConditionPipeSolverEnum

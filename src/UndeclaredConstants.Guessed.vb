@@ -177,10 +177,11 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const PresentStatus As Integer = 1
     Friend Const NotPresentStatus As Integer = 2
 
-    ' First used in SolveMod.11.vb.
-    Friend Const gJCT_STATUS_CLOSED As Integer = 0
-    Friend Const gJCT_STATUS_FULL_OPEN_COMPLETE_LIQ_PKG As Integer = 1
-    Friend Const gJCT_STATUS_FULL_OPEN_COMPLETE_GAS_PKG As Integer = 2
+    ' First used in SolveMod.11.vb. A junction's ModelStatus: 0 normal, 1 closed by user
+    ' (scPipeSysStatEnum, SolveMod.30.vb:118-133; SolveMod.46.vb:724-729 gives 1, 3, 4 no flow).
+    Friend Const gJCT_STATUS_CLOSED As Integer = 1
+    Friend Const gJCT_STATUS_FULL_OPEN_COMPLETE_LIQ_PKG As Integer = 20 ' Guessed: no status of this name; numbered past the statuses shown
+    Friend Const gJCT_STATUS_FULL_OPEN_COMPLETE_GAS_PKG As Integer = 21 ' Guessed: no status of this name; numbered past the statuses shown
 
     ' First used in SolveMod.15.vb. Done statuses are 1 and not-done 0 (SolveMod.7.vb sets and tests
     ' LegDoneStatus 1/0 and JctDoneStatus as a Boolean).
