@@ -217,6 +217,25 @@ Public Class EnumNumbersTests
         Next
     End Sub
 
+    ' A flow control valve (type 2) with no special condition keeps its mass flow set-point in
+    ' the solver set-up; a closed one (special condition 1) gets none.
+    <Test>
+    Public Sub FlowControlValveKeepsItsSetPointUnlessClosed()
+        StartBehindLicenceCheck()
+        Dim Index As Integer = BuildTwoPipeModel(JunctionTypeEnum.CONTROL_VALVE)
+        With JctObj(Index).JControlValve
+            .ValveType = 2
+            .ControlType = 1
+            .ControlUnits = "lbm/sec"
+            .ControlValue = 10
+            For Each Condition In {0, 1}
+                JctObj(Index).SpecialConditionSolver = Condition
+                .SetupInitialSolverData(analysisTypeEnum.analysisTypeSteady)
+                Assert.That(.FlowControlSolver, [Is].EqualTo(If(Condition = 0, 10.0F, 0.0F)).Within(0.001), Condition.ToString())
+            Next
+        End With
+    End Sub
+
     ' The solver's sound power level check (CheckSoundPowerLevel) reads the junction output it
     ' names (69) and posts its warning as a message type the message manager keeps.
     <Test>
