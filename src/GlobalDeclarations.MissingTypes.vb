@@ -563,7 +563,7 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Workspace_Mod.10.vb.</summary>
     Public Enum ReliefValveStateConstants
-        Closed
+        Closed = 1 ' the relief valve's ValveState: 0 open (ReliefValve.9.vb:106), 1 closed (reliefvalveOpenCloseEnum)
     End Enum
     ''' <summary>Used in Pipe_Cls.20.vb.</summary>
     Public Enum RestrainEnum
@@ -747,9 +747,11 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Workspace_Mod.10.vb.</summary>
     Public Enum ValveStateConstants
-        ValveClosed
-        Open = 1
-        Closed = 2
+        ' ValveState 0 open, 1 closed: the check valve (SolveMod.51.vb:744-746) and the relief valve
+        ' ("initially open" 0, ReliefValve.9.vb:106; reliefvalveOpenCloseEnum).
+        ValveClosed = 1
+        Open = 0
+        Closed = 1
     End Enum
     ''' <summary>Used in ComponentData.14.vb.</summary>
     Public Enum ViscosityConstantEnum

@@ -5533,8 +5533,8 @@ End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
 Public Enum checkvalveOpenClosedEnum
-    checkvalveClosed
-    checkvalveOpen
+    checkvalveClosed = 1 ' the check valve's ValveState: 0 open, 1 closed (SolveMod.51.vb:744-746 closes 0 to 1), as CheckValveStateEnum
+    checkvalveOpen = 0
 End Enum
 
 ''' <summary>Used in Pipe_Mod.vb.</summary>
