@@ -252,9 +252,9 @@ Friend NotInheritable Class ValveComponent
     Private Sub New()
     End Sub
     Public Enum VALVELOSSTYPE
-        COEFFICIENTKV
-        COEFFICIENTCV
-        COEFFICIENTK
+        COEFFICIENTKV = 7 ' valve LossType 0 Cv, 1 K, 7 Kv (losstypeEnum); the Kv case converts with Kv_To_Cv (SOLVMOD2.19.vb:149, 204-206)
+        COEFFICIENTCV = 0
+        COEFFICIENTK = 1
     End Enum
     Public Enum ReliefValveValveType
         POP_TYPE
