@@ -1649,9 +1649,9 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
 Public Enum PipeEndType
-    Inlet
-    Outlet
-    NotAtEnd
+    Inlet = 1 ' a goal's Object1Location: 1 inlet, 2 outlet, 0 neither (GSCMgr_Form.3.vb:371-380, AS_GSCGoalsUC.2.vb:365-372)
+    Outlet = 2
+    NotAtEnd = 0
 End Enum
 
 ''' <summary>Used in Optimization_Mod.14.vb.</summary>
@@ -3778,11 +3778,13 @@ End Enum
 
 ''' <summary>Used in FileIO_Mod.13.vb.</summary>
 Public Enum FluidTypes
-    CPIdealGas
-    CPLEGas
-    CPSolid
-    CPFluid
-    CPRealGasMix
+    ' Fluid.FluidType: 2 Chempak, 3 Chempak mixture (Fluid_Mod.vb:510; fltLibraryCP_Fixed/_Multi); the three kinds
+    ' kept off the recent list have no fluid type of their name: Guessed, numbered past 0-7.
+    CPIdealGas = 8
+    CPLEGas = 9
+    CPSolid = 10
+    CPFluid = 2
+    CPRealGasMix = 3
 End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.5.vb, AnalysisSetup_Form.9.vb, DBCustom_Mod.4.vb and 11 more.</summary>
