@@ -1139,34 +1139,38 @@ End Enum
 
 ''' <summary>Used in SolveMod.11.vb.</summary>
 Public Enum PFDBasicCompVar
-    outValveSumDin_MassFlow
-    outValveSumDP
-    outValveSumDin_PressureIn
-    outValveSumPress_In
-    outJctPress_In
-    outJctPress_Out
-    outValveSumCV
-    outValveSumK
-    outValveSumOpenPct
-    outValveSumArea
-    outValveSumRefArea
-    outValveSumDia
-    outValveSumVolFlowCum
-    outValveSumMassFlowCum
-    outValveSumDP_Pipes
-    outValveSumFlowThruJct
-    outValveSumFPstar
-    outValveSumRev_Vel
-    outValveSumCVRaw
-    outValveSumKc
-    outValveSumKcRaw
-    outValveSumXt
-    outValveSumLcv
-    outValveSumY
-    outValveSumXChoked
-    outValveSumXt_DP
-    outValveSumXtG
-    outValveSumXtpSolv
+    ' GetValveSumOutputVars' OutType: the valve summary codes, valvesumOutputEnum's (SolveMod.62.vb:89 passes 4 for
+    ' the drop in psid), each by what its case returns (SolveMod.11.vb:97-1854): 3 mass flow, 4 drop, 6/17 inlet/outlet
+    ' pressure, 7 Cv, 8 K, 9 % open, 10 area, 13/14 orifice area/diameter, 15/16 cumulative volume/mass, 18 static
+    ' drop, 19 FP, 20 FR, 21 Rev, 22 Cv estimated, 23/24 Kv (estimated), 25 xT, 27 Y, 28 FkXt, 29 x, 30 x choked, 31 xTP.
+    outValveSumDin_MassFlow = 3
+    outValveSumDP = 4
+    outValveSumDin_PressureIn = 6
+    outValveSumPress_In = 17
+    outJctPress_In = 1 ' junction output codes passed to GetJctIndexOrValueFromOutFile (SolveMod.11.vb:352-354): OUT_JCT_P_IN 1, OUT_JCT_P_OUT 2
+    outJctPress_Out = 2
+    outValveSumCV = 7
+    outValveSumK = 8
+    outValveSumOpenPct = 9
+    outValveSumArea = 10
+    outValveSumRefArea = 13
+    outValveSumDia = 14
+    outValveSumVolFlowCum = 15
+    outValveSumMassFlowCum = 16
+    outValveSumDP_Pipes = 18
+    outValveSumFlowThruJct = 19
+    outValveSumFPstar = 20
+    outValveSumRev_Vel = 21
+    outValveSumCVRaw = 22
+    outValveSumKc = 23
+    outValveSumKcRaw = 24
+    outValveSumXt = 25
+    outValveSumLcv = 40 ' Guessed: no valve summary code of this name
+    outValveSumY = 27
+    outValveSumXChoked = 30
+    outValveSumXt_DP = 29
+    outValveSumXtG = 28
+    outValveSumXtpSolv = 31
 End Enum
 
 ''' <summary>Used in Valve.5.vb.</summary>
@@ -2407,16 +2411,18 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.8.vb.</summary>
 Public Enum Jcteq
-    gencomp_JType
-    hexexchgr_JType
-    orifice_JType
-    reliefValve_JType
-    screen_JType
-    spray_JType
-    threeWayValve_JType
-    threeInlineCompositeWye_JType
-    valve_JType
-    venturi_JType
+    ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331): JunctionTypeEnum's numbers,
+    ' each loop reading its own junction list (JctTeeWye for the tee, ModelData_Mod.8.vb:486-487).
+    gencomp_JType = 20
+    hexexchgr_JType = 15
+    orifice_JType = 12
+    reliefValve_JType = 21
+    screen_JType = 14
+    spray_JType = 16
+    threeWayValve_JType = 27
+    threeInlineCompositeWye_JType = 7
+    valve_JType = 8
+    venturi_JType = 13
 End Enum
 
 ''' <summary>Used in Bend_Form.4.vb.</summary>
