@@ -18,143 +18,147 @@ End Enum
 
 ''' <summary>Used in Pump.10.vb, SOLVMOD2.2.vb.</summary>
 Public Enum PumpParams
-    ppPumpType
-    ppPumpConfig
-    ppfluidtype
-    ppDesignFlowHead
-    ppSpeed
-    ppControlIfExceeded
-    ppViscosityCorrection
-    ppThermalPercentage
-    ppSealDrag
-    ppshaftsize
-    ppMaxImpellerDia
-    ppRefDensityType
-    ppOptimizeFlag
-    ppUnitCostsName
-    ppNumConstraints
-    ppFlowRate
-    ppEqnCurveFit
-    ppNPSHEqnCurveFit
-    ppEffEqnCurveFit
-    ppNPSHAffinityExponent
-    ppRunoutFlow
-    pppercentthermal
-    ppPumpRatedConditions
-    ppPumpFourQuadRatedCondition
-    ppNPSHRefElevation
-    ppNominalEfficiency
-    ppNominalNPSH
-    ppHammer
-    ppHammerOutputType
-    ppHammerOutputStation
-    ppHammerOutputTime
-    ppHammerImpulseStart
-    ppHammerImpulseFinish
-    ppHammerStartHead
-    ppHammerStartFlow
-    ppHammerAllowShutoffHead
-    ppHammerImpulseType
-    ppHammerSSMatching
-    ppHammerUseStartupPlanner
-    ppRegimeTypes
-    ppNumPumps
-    ppImpellerRatio
-    ppHasVariableSpeedControl
-    ppHasSpeedUpUnderRetardation
-    ppPercentDependentValues
-    ppTransientSpecialCondition
-    ppRepeatTransient
-    ppAbsoluteTime
-    ppEventParameter
-    ppShutdownEventParameter
-    ppIntegralCheckValve
-    ppStagnationStatic
-    ppControlValue
-    ppControlPressureStagnation
-    ppslurrypumpderatemethod
-    ppslurrypumpEfficiencyDerateMethod
-    ppPumpSubmerged
-    ppPumpStaticLift
-    ppDP
-    ppPumpSpeedUnits
-    ppPumpSpeedSource
-    ppInertia
-    ppRatedSpeed
-    ppFourQuadModel
-    ppFourQuadDataType
-    ppBackwardRotation
-    ppUserPumpCH
-    ppUserPumpCQ
-    ppUserPumpCE
-    ppUseSteadyState
-    ppRatedHeadRise
-    ppNPSHaRequired
-    ppRatedPressureRise
-    ppFourQuadNumPoints
-    ppPumpEffUserSpecValue
-    ppPumpOptimalNPSHaUserSpecValue
-    ppPumpOptimalEfficiencyUserSpecValue
-    ppPORSource
-    ppSuppressPORCheck
-    ppPORLower
-    ppPORUpper
-    ppAORSource
-    ppAORFlow
-    ppSuppressAORCheck
-    ppAORLowerFlowFullSpeed
-    ppAORLowerFlowMinSpeed
-    ppAORHigherFlowFullSpeed
-    ppAORHigherFlowMinSpeed
-    pppercentspeed
-    ppUsePresetSpeedOnly
-    ppSpeedPresetRatio
-    ppUseMinMaxSpeeds
-    ppMaxPumpSpeedRatio
-    ppMinPercentSpeed
-    ppPipingGroup
-    ppPumpCategory
-    ppJunctionNosForLineSizeCalcsUpstream
-    ppPDAccHeadFlag
-    ppPDAccHeadPumpType
-    ppPDAccHeadFluidType
-    ppPDAccHeadC
-    ppPDAccHeadK
-    ppPDAccHeadSpeedRPM
-    ppUseSteadyStateSoftware
-    ppTransientModel
-    ppTransientSpeedUnits
-    ppDPCalib
-    ppFQCalib
-    ppGenericCalib
-    ppHOPSCalib
-    ppHZVCalib
-    ppDeviationCalib
-    ppPD_FlowrateType
-    ppRefInletConditionsType
-    ppRefInletPressure
-    ppRefInletTemperature
-    ppPDMinNumberOfTimeStepsPerCrankAngleCycle
-    ppPDAutoMixCompressibleMedia
-    ppPDTreatNonLinearChokeFlowAsPipe
-    ppPDAutomaticSuctionHead
-    ppPDAutoInletAirChamber
-    ppPDAutoOutletAirChamber
-    ppPDize
-    ppPD_IsDischargeValveLimiting
-    ppPD_NonSimultaneousValveOperationEnabled
-    ppPDSuctionHead
-    ppPDCrankShaftInitialOffsetAngle
-    ppSuctionValve_IsOpeningScheduled
-    ppSuctionValve_OpeningAngle
-    ppSuctionValve_ClosingAngle
-    ppDischargeValve_IsOpeningScheduled
-    ppDischargeValve_OpeningAngle
-    ppDischargeValve_ClosingAngle
-    ppPD_CylindersAreDoubleActing
-    pump_FlowBoost
-    pump_AdditionalFlowBoostControl
-    pump_PqData
+    ' The pump's model-data codes (jctpumplistItems, Pump.24.vb; the list Pump.13.vb passes), as the Model Data
+    ' grid's fill (Pump.10.vb) takes them in that order: 102 type ... 129 nominal NPSH, 140 number of pumps ...
+    ' 172, 173 POR source, 176 AOR limits, 182 minimum speed ... 190 PD flow rate type, 197 reference inlet
+    ' conditions, 208 PD cylinders; names with no code of their own are Guessed, numbered past 209.
+    ppPumpType = 102
+    ppPumpConfig = 103
+    ppfluidtype = 104
+    ppDesignFlowHead = 105
+    ppSpeed = 106
+    ppControlIfExceeded = 107
+    ppViscosityCorrection = 108
+    ppThermalPercentage = 110
+    ppSealDrag = 111
+    ppshaftsize = 112
+    ppMaxImpellerDia = 113
+    ppRefDensityType = 114
+    ppOptimizeFlag = 115
+    ppUnitCostsName = 116
+    ppNumConstraints = 117
+    ppFlowRate = 118
+    ppEqnCurveFit = 119
+    ppNPSHEqnCurveFit = 120
+    ppEffEqnCurveFit = 121
+    ppNPSHAffinityExponent = 122
+    ppRunoutFlow = 123
+    pppercentthermal = 124
+    ppPumpRatedConditions = 125
+    ppPumpFourQuadRatedCondition = 126
+    ppNPSHRefElevation = 127
+    ppNominalEfficiency = 128
+    ppNominalNPSH = 129
+    ppHammer = 130
+    ppHammerOutputType = 131
+    ppHammerOutputStation = 132
+    ppHammerOutputTime = 133
+    ppHammerImpulseStart = 134
+    ppHammerImpulseFinish = 135
+    ppHammerStartHead = 136
+    ppHammerStartFlow = 137
+    ppHammerAllowShutoffHead = 138
+    ppHammerImpulseType = 230 ' Guessed
+    ppHammerSSMatching = 231 ' Guessed
+    ppHammerUseStartupPlanner = 232 ' Guessed
+    ppRegimeTypes = 233 ' Guessed
+    ppNumPumps = 140
+    ppImpellerRatio = 141
+    ppHasVariableSpeedControl = 142
+    ppHasSpeedUpUnderRetardation = 143
+    ppPercentDependentValues = 144
+    ppTransientSpecialCondition = 145
+    ppRepeatTransient = 146
+    ppAbsoluteTime = 147
+    ppEventParameter = 148
+    ppShutdownEventParameter = 149
+    ppIntegralCheckValve = 150
+    ppStagnationStatic = 151
+    ppControlValue = 152
+    ppControlPressureStagnation = 153
+    ppslurrypumpderatemethod = 154
+    ppslurrypumpEfficiencyDerateMethod = 155
+    ppPumpSubmerged = 156
+    ppPumpStaticLift = 157
+    ppDP = 158
+    ppPumpSpeedUnits = 159
+    ppPumpSpeedSource = 160
+    ppInertia = 161
+    ppRatedSpeed = 162
+    ppFourQuadModel = 163
+    ppFourQuadDataType = 164
+    ppBackwardRotation = 165
+    ppUserPumpCH = 166
+    ppUserPumpCQ = 167
+    ppUserPumpCE = 168
+    ppUseSteadyState = 169
+    ppRatedHeadRise = 170
+    ppNPSHaRequired = 171
+    ppRatedPressureRise = 172
+    ppFourQuadNumPoints = 234 ' Guessed
+    ppPumpEffUserSpecValue = 235 ' Guessed
+    ppPumpOptimalNPSHaUserSpecValue = 236 ' Guessed
+    ppPumpOptimalEfficiencyUserSpecValue = 237 ' Guessed
+    ppPORSource = 173
+    ppSuppressPORCheck = 238 ' Guessed
+    ppPORLower = 175
+    ppPORUpper = 174
+    ppAORSource = 239 ' Guessed
+    ppAORFlow = 176
+    ppSuppressAORCheck = 240 ' Guessed
+    ppAORLowerFlowFullSpeed = 177
+    ppAORLowerFlowMinSpeed = 178
+    ppAORHigherFlowFullSpeed = 179
+    ppAORHigherFlowMinSpeed = 180
+    pppercentspeed = 241 ' Guessed
+    ppUsePresetSpeedOnly = 242 ' Guessed
+    ppSpeedPresetRatio = 243 ' Guessed
+    ppUseMinMaxSpeeds = 244 ' Guessed
+    ppMaxPumpSpeedRatio = 245 ' Guessed
+    ppMinPercentSpeed = 182
+    ppPipingGroup = 183
+    ppPumpCategory = 184
+    ppJunctionNosForLineSizeCalcsUpstream = 185
+    ppPDAccHeadFlag = 186
+    ppPDAccHeadPumpType = 246 ' Guessed
+    ppPDAccHeadFluidType = 247 ' Guessed
+    ppPDAccHeadC = 248 ' Guessed
+    ppPDAccHeadK = 249 ' Guessed
+    ppPDAccHeadSpeedRPM = 250 ' Guessed
+    ppUseSteadyStateSoftware = 188
+    ppTransientModel = 189
+    ppTransientSpeedUnits = 251 ' Guessed
+    ppDPCalib = 252 ' Guessed
+    ppFQCalib = 253 ' Guessed
+    ppGenericCalib = 254 ' Guessed
+    ppHOPSCalib = 255 ' Guessed
+    ppHZVCalib = 256 ' Guessed
+    ppDeviationCalib = 257 ' Guessed
+    ppPD_FlowrateType = 190
+    ppRefInletConditionsType = 197
+    ppRefInletPressure = 258 ' Guessed
+    ppRefInletTemperature = 259 ' Guessed
+    ppPDMinNumberOfTimeStepsPerCrankAngleCycle = 260 ' Guessed
+    ppPDAutoMixCompressibleMedia = 261 ' Guessed
+    ppPDTreatNonLinearChokeFlowAsPipe = 262 ' Guessed
+    ppPDAutomaticSuctionHead = 263 ' Guessed
+    ppPDAutoInletAirChamber = 264 ' Guessed
+    ppPDAutoOutletAirChamber = 265 ' Guessed
+    ppPDize = 266 ' Guessed
+    ppPD_IsDischargeValveLimiting = 267 ' Guessed
+    ppPD_NonSimultaneousValveOperationEnabled = 268 ' Guessed
+    ppPDSuctionHead = 269 ' Guessed
+    ppPDCrankShaftInitialOffsetAngle = 270 ' Guessed
+    ppSuctionValve_IsOpeningScheduled = 271 ' Guessed
+    ppSuctionValve_OpeningAngle = 272 ' Guessed
+    ppSuctionValve_ClosingAngle = 273 ' Guessed
+    ppDischargeValve_IsOpeningScheduled = 274 ' Guessed
+    ppDischargeValve_OpeningAngle = 275 ' Guessed
+    ppDischargeValve_ClosingAngle = 276 ' Guessed
+    ppPD_CylindersAreDoubleActing = 208
+    pump_FlowBoost = 134 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
+    pump_AdditionalFlowBoostControl = 135 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
+    pump_PqData = 136 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
@@ -753,64 +757,66 @@ End Enum
 
 ''' <summary>Used in Pump.12.vb.</summary>
 Public Enum PumpParamNumber
-    FanCompType
-    PumpPDCompCategory
-    PumpPDCompBleed
-    PumpPDCompAccelType
-    PumpPDFlowRate
-    PumpPDFlowRateType
-    PumpPDCompType
-    PumpPDAmbientType
-    FanPumpCoolingAir
-    FanPumpCoolingAirSRho
-    FanPumpElecMotorEx
-    PumpAddedHeadCurveConstantA
-    PumpEffHeadPowerCurveConstantA
-    PumpAddedPressType
-    PumpPDTapperQ
-    PumpQNSpeedPump
-    PumpSpeedConstant
-    PumpSpeedControlledWhen
-    PumpHeatAdded
-    PumpViscosityCorrection
-    PumpPDProcess
-    PumpPDShaftSize
-    PumpPDImpD
-    FanPumpSealDrag
-    PumpNPSHRefElev
-    PumpNumberOfPumps
-    PumpPDImpDRatio
-    PumpSizingLevel
-    PumpProductName
-    PumpDesignReqs
-    PumpFirstTransExist
-    PumpSecondTransExist
-    PumpFirstEvent
-    PumpSecondEvent
-    PumpAbsTransEvent
-    PumpTransSpecConditions
-    PumpRepeatTrans
-    PumpDelayTrans
-    PumpNomEff
-    PumpNomNPSH
-    PumpVariableSpeedCheckValve
-    PumpSubPressureType
-    PumpBackwardsRotation
-    PumpTransientType
-    PumpRotatingInertiaVar
-    PumpRatedSpeedVar
-    PumpPerfCurveInSim
-    PumpFourQDatSource
-    PumpFourQDimRefPoint
-    PumpSSLMethODs
-    SSLUserCH
-    SSLUserCQ
-    SSLUserCE
-    SSLEfficiencyDerating
-    PumpDynamicViscosityMinimumSpeed
-    PumpDynamicViscosityCommonPipingGroupName
-    PumpDynamicViscosityRatedCapacity
-    PumpDynamicViscosityAllowableOpRange
+    ' The pump's model-data codes (jctpumplistItems, Pump.24.vb), each by the column header its case writes
+    ' (Pump.12.vb) and the list's own name for the code (Pump.13.vb: 102 Comp./Fan Type, 184 Pump Category, ...).
+    FanCompType = 102
+    PumpPDCompCategory = 184
+    PumpPDCompBleed = 185
+    PumpPDCompAccelType = 186
+    PumpPDFlowRate = 105
+    PumpPDFlowRateType = 190
+    PumpPDCompType = 208
+    PumpPDAmbientType = 103
+    FanPumpCoolingAir = 118
+    FanPumpCoolingAirSRho = 114
+    FanPumpElecMotorEx = 197
+    PumpAddedHeadCurveConstantA = 119
+    PumpEffHeadPowerCurveConstantA = 121
+    PumpAddedPressType = 151
+    PumpPDTapperQ = 123
+    PumpQNSpeedPump = 106
+    PumpSpeedConstant = 152
+    PumpSpeedControlledWhen = 107
+    PumpHeatAdded = 110
+    PumpViscosityCorrection = 108
+    PumpPDProcess = 124
+    PumpPDShaftSize = 112
+    PumpPDImpD = 113
+    FanPumpSealDrag = 111
+    PumpNPSHRefElev = 127
+    PumpNumberOfPumps = 140
+    PumpPDImpDRatio = 141
+    PumpSizingLevel = 115
+    PumpProductName = 116
+    PumpDesignReqs = 117
+    PumpFirstTransExist = 142
+    PumpSecondTransExist = 143
+    PumpFirstEvent = 148
+    PumpSecondEvent = 149
+    PumpAbsTransEvent = 144
+    PumpTransSpecConditions = 145
+    PumpRepeatTrans = 146
+    PumpDelayTrans = 147
+    PumpNomEff = 128
+    PumpNomNPSH = 129
+    PumpVariableSpeedCheckValve = 150
+    PumpSubPressureType = 156
+    PumpBackwardsRotation = 165
+    PumpTransientType = 189
+    PumpRotatingInertiaVar = 161
+    PumpRatedSpeedVar = 162
+    PumpPerfCurveInSim = 188
+    PumpFourQDatSource = 164
+    PumpFourQDimRefPoint = 169
+    PumpSSLMethODs = 154
+    SSLUserCH = 166
+    SSLUserCQ = 167
+    SSLUserCE = 168
+    SSLEfficiencyDerating = 155
+    PumpDynamicViscosityMinimumSpeed = 182
+    PumpDynamicViscosityCommonPipingGroupName = 183
+    PumpDynamicViscosityRatedCapacity = 173
+    PumpDynamicViscosityAllowableOpRange = 176
 End Enum
 
 ''' <summary>Used in Pipe_Cls.6.vb.</summary>

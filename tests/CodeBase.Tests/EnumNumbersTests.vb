@@ -273,8 +273,8 @@ Public Class EnumNumbersTests
         Assert.That(Read.Elevation, [Is].EqualTo(12.5F))
     End Sub
 
-    ' Scenario comparison and the property editor read an object's model data by the codes its
-    ' list gives (GetMDParamDictionary): a pump's 102 type and 154 slurry derating method
+    ' Scenario comparison, the property editor and the Model Data grid read an object's model data
+    ' by the codes its list gives (GetMDParamDictionary): a pump's 102 type and 154 slurry derating method
     ' (Pump.13.vb), a new pipe's 41 and 42, shown on the workspace (5) and in the output (-1).
     <Test>
     Public Sub ModelDataCodesReadTheObjectsOwnValues()
@@ -282,6 +282,9 @@ Public Class EnumNumbersTests
         Dim Index = BuildTwoPipeModel(JunctionTypeEnum.PUMP)
         Assert.That(JctObj(Index).GetMDParameterValue(102, JunctionTypeEnum.PUMP), [Is].EqualTo("Comp./Fan Curve"))
         Assert.That(JctObj(Index).GetMDParameterValue(154, JunctionTypeEnum.PUMP), [Is].EqualTo("None - Do Not Derate"))
+        Dim Row As New Text.StringBuilder
+        JctObj(Index).JPump.FillJctTypeMDGrid(JctObj(Index), 102, Row)
+        Assert.That(Row.ToString(), [Is].EqualTo(vbTab & "Comp./Fan Curve"))
         Dim Pipe = PipeObj(PipeIndexFromTag(1))
         Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnWorkspace), [Is].EqualTo("Shown"))
         Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnOutput), [Is].EqualTo("Shown"))
