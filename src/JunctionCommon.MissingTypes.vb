@@ -68,7 +68,9 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in HeatExchanger.5.vb.</summary>
     Public Enum JncParamPos
-        HT_TYPE_OF_LOSS
+        ' The heat exchanger's model-data codes (jctheatexchlistItems, HeatExchanger.12.vb:10-60), in their
+        ' order: 102 loss model ... 132 reference density, 136 transient special condition ... 148.
+        HT_TYPE_OF_LOSS = 102
         HT_USER_LOSS
         HT_FLOW_TYPE_OR_PRESS_LOSS
         HT_CURVE_FIT_TYPE

@@ -1266,38 +1266,41 @@ End Enum
 
 ''' <summary>Used in ReliefValve.7.vb.</summary>
 Public Enum ParametricDataParameters
-    JctTypeParam
-    OpeningTypeParam
-    ClosingTypeParam
-    ValveBackpressureTypeParam
-    VarLossProfileDataTypeParam
-    PopAbsolutePressureParam
-    ValveExitPressureParam
-    OverPressureParam
-    BlowdownParam
-    RemoteSensingOptionParam
-    ConstLossParam
-    LossModelParam
-    LossValueModelParam
-    CdASourceParam
-    CheckRateLimitParam
-    IJCTTypeDragCoeffParam
-    IJCTTypeValveLiquidRecoveryCoeffParam
-    IJCTInternalDiamParam
-    ReferenceDensityParam
-    IndependentVariableParam
-    CoeffOfLossParam
-    ValveBaseAreaParam
-    ValveSizingLevelParam
-    JunctionCostLibraryParam
-    CvVsXTDataGeneratedParam
-    TransOpenDataGeneratedParam
-    TransCloseDataGeneratedParam
-    TransDataAbsoluteParam
-    TransSpecialConditionParam
-    LiquidFillDrainGasVentParam
-    LiquidFillDrainGasCdAParam
-    LiquidFDGasTempParam
+    ' The relief valve's model-data codes (jctreliefvalvelistItems, ReliefValve.12.vb:3-40), each by the column
+    ' header its case writes (ReliefValve.7.vb) and the list's name for the code (ReliefValve.8.vb:53-75); the CdA
+    ' data source column takes the effective orifice area's 132.
+    JctTypeParam = 106
+    OpeningTypeParam = 123
+    ClosingTypeParam = 124
+    ValveBackpressureTypeParam = 125
+    VarLossProfileDataTypeParam = 126
+    PopAbsolutePressureParam = 107
+    ValveExitPressureParam = 108
+    OverPressureParam = 127
+    BlowdownParam = 128
+    RemoteSensingOptionParam = 130
+    ConstLossParam = 109
+    LossModelParam = 102
+    LossValueModelParam = 103
+    CdASourceParam = 132
+    CheckRateLimitParam = 131
+    IJCTTypeDragCoeffParam = 115
+    IJCTTypeValveLiquidRecoveryCoeffParam = 116
+    IJCTInternalDiamParam = 117
+    ReferenceDensityParam = 122
+    IndependentVariableParam = 104
+    CoeffOfLossParam = 105
+    ValveBaseAreaParam = 110
+    ValveSizingLevelParam = 111
+    JunctionCostLibraryParam = 114
+    CvVsXTDataGeneratedParam = 133
+    TransOpenDataGeneratedParam = 120
+    TransCloseDataGeneratedParam = 121
+    TransDataAbsoluteParam = 118
+    TransSpecialConditionParam = 119
+    LiquidFillDrainGasVentParam = 135
+    LiquidFillDrainGasCdAParam = 136
+    LiquidFDGasTempParam = 137
 End Enum
 
 ''' <summary>Used in CurveFit_Form.5.vb.</summary>
