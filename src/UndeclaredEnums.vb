@@ -1927,20 +1927,23 @@ End Enum
 
 ''' <summary>Used in JunctionCommon.9.vb.</summary>
 Public Enum MDParamEnum
-    Name
-    ObjectDefinedFlag
-    Elevation
-    OutletElevation
-    DesignFactor
-    InitialPressure
-    InitialTemperature
-    ConnectedPipes
-    Source
-    Special
-    DesignAlerts
-    ShowNumber
-    ShowOnWorkspace
-    ShowInOutput
+    ' A junction's common model-data codes, as its list and value lookup take them (JunctionCommon.8.vb:441-605, 638-655:
+    ' 2 name, 9 defined, 5 elevation, 14 design factor, 6/7 initial pressure/temperature, 10 pipes, 3 library source,
+    ' 30 design alerts, 101 special condition, 4 number/name, 11 workspace, 12 output).
+    Name = 2
+    ObjectDefinedFlag = 9
+    Elevation = 5
+    OutletElevation = 90 ' Guessed: no code shows it
+    DesignFactor = 14
+    InitialPressure = 6
+    InitialTemperature = 7
+    ConnectedPipes = 10
+    Source = 3
+    Special = 101
+    DesignAlerts = 30
+    ShowNumber = 4
+    ShowOnWorkspace = 11
+    ShowInOutput = 12
 End Enum
 
 ''' <summary>Used in Pump_Form.21.vb.</summary>
@@ -4323,10 +4326,12 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.7.vb.</summary>
 Public Enum JuncObj
-    CJE_AreaChange
-    CJE_Elbow
-    CJE_CheckValve
-    CJE_ControlValve
+    ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331); each loop reads its own list
+    ' (JctAreaChange, JctElbow, JctCheckValve, JctControlValve: ModelData_Mod.7.vb:330-533).
+    CJE_AreaChange = 5
+    CJE_Elbow = 6
+    CJE_CheckValve = 10
+    CJE_ControlValve = 9
 End Enum
 
 ''' <summary>
