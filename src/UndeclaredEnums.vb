@@ -4970,9 +4970,9 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.27.vb.</summary>
 Public Enum PORAORTypeEnum
-    PORAORperff50
-    PORAORperff75
-    PORAORBoth
+    PORAORperff50 = 1 ' the graph's PORAOR flags: POR 1, AOR 2, both 3 (GraphData_Form.26.vb:214-229)
+    PORAORperff75 = 2
+    PORAORBoth = 3
 End Enum
 
 ''' <summary>Used in Output_Mod.5.vb.</summary>
