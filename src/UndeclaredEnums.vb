@@ -5051,7 +5051,7 @@ End Enum
 
 ''' <summary>Used in Valve_Form.17.vb.</summary>
 Public Enum LossMethodType
-    LossMethodType_3K_user
+    LossMethodType_3K_user = 11 ' the valve's user 3-K, darby3KLossTypeValveEnum.darby3KLossTypeValveUser (0 is the 45-degree angle valve)
 End Enum
 
 ''' <summary>Used in Optimization_Mod.18.vb.</summary>
