@@ -41,8 +41,8 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in SOLVMOD2.30.vb.</summary>
     Public Enum ConnectionEndEnum
-        connInlet
-        connOutlet
+        connInlet = 1 ' a junction's pipe slots PipeIndex(1), PipeIndex(2) ("inlet pipe 1", SOLVMOD2.30.vb:246; SolveMod.86.vb:177-181)
+        connOutlet = 2
     End Enum
     ''' <summary>Used in ExcelExportManager.9.vb.</summary>
     Public Enum ConstraintIndexEnum
