@@ -324,12 +324,14 @@ Friend NotInheritable Class ASME97SteamAndWater
     Private Sub New()
     End Sub
     Public Enum SteamAndWaterPropertiesEnum
-        Density
-        Cp
-        Gamma
-        SonicVelocity
-        Viscosity
-        ThermalConductivity
+        ' The steam tables' property codes (GetASME97PropertyResults, ASME97Steam_Mod.vb:395-465): 4 density,
+        ' 14 Cp, 17 Cp/Cv, 16 speed of sound, 13 viscosity, 12 thermal conductivity.
+        Density = 4
+        Cp = 14
+        Gamma = 17
+        SonicVelocity = 16
+        Viscosity = 13
+        ThermalConductivity = 12
     End Enum
 End Class
 
