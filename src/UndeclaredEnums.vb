@@ -889,7 +889,7 @@ End Enum
 
 ''' <summary>Used in Output_Mod.5.vb, SelectSpecial_Form.vb.</summary>
 Public Enum PipeOutputParamID
-    Volume
+    Volume = 191 ' Guessed: no code shows these (they were 0-48, the pipe table's flow, velocity and pressure numbers); past its 1-190, and SegLength (194) a slot no parameter fills
     IncompVolume
     CumulativeCondensate
     SegLength
@@ -2052,14 +2052,15 @@ End Enum
 
 ''' <summary>Used in Optimization_Mod.2.vb.</summary>
 Public Enum OutputParameterIndexEnum
-    pipeOutCostOperation
-    jctOutCostOperation
-    pipeOutFluidVolume
-    pipeOutPipeSurface
-    pipeOutPipeWeight
-    pipeOutFluidPipeWeight
-    pipeOutSizingMsg
-    jctOutSizingMsg
+    ' The cost ones are compared with the cost report table's IDs: its twin costreportOutputEnum's numbers.
+    pipeOutCostOperation = 15
+    jctOutCostOperation = 15
+    pipeOutFluidVolume = 20
+    pipeOutPipeSurface = 21
+    pipeOutPipeWeight = 22
+    pipeOutFluidPipeWeight = 23
+    pipeOutSizingMsg = 0 ' Guessed: no code shows it; slot 0, which no list shows (6 and 7 hid the pipe's velocity out and the junction's gradeline in)
+    jctOutSizingMsg = 0 ' Guessed: as pipeOutSizingMsg
 End Enum
 
 ''' <summary>Used in Optimization_Mod.22.vb, Optimization_Mod.26.vb.</summary>
@@ -5038,7 +5039,7 @@ End Enum
 
 ''' <summary>Used in Output_Mod.5.vb, SelectSpecial_Form.vb.</summary>
 Public Enum JctOutputParamID
-    Volume
+    Volume = 71 ' Guessed: no code shows these (they were 0-2, the junction table's pressures); past its 1-70
     IncompVolume
     CumulativeCondensate
 End Enum
