@@ -41,25 +41,16 @@ Partial Module Output_Mod
 
         ' The catalogue is built from the main window's analysis type the first time the
         ' AFTAPIParameters module is used. At start-up the tables are made before the main window
-        ' exists, so there they are filled once the program is idle with its main window made.
-        If FORMMDI Is Nothing Then
-            AddHandler System.Windows.Forms.Application.Idle, AddressOf FillOutputParamTablesWhenMainWindowExists
-        Else
-            FillOutputParamTablesFromCatalogue()
-        End If
+        ' exists, so there the start-up fills them once it has made it (Start_Form.InitialInfo),
+        ' before the first model takes its output columns from them.
+        If FORMMDI IsNot Nothing Then FillOutputParamTablesFromCatalogue()
         Exit Sub
 ErrHandler:
         HandleError(True, "SetUpOutputParamObjects", Err.Number, Err.Description, "Output_Mod")
     End Sub
 
-    Private Sub FillOutputParamTablesWhenMainWindowExists(sender As Object, e As EventArgs)
-        If FORMMDI Is Nothing Then Exit Sub
-        RemoveHandler System.Windows.Forms.Application.Idle, AddressOf FillOutputParamTablesWhenMainWindowExists
-        FillOutputParamTablesFromCatalogue()
-    End Sub
-
     ''' <summary>Fills the tables SetUpOutputParamObjects made from the parameter catalogue.</summary>
-    Private Sub FillOutputParamTablesFromCatalogue()
+    Friend Sub FillOutputParamTablesFromCatalogue()
         If EXE_Mode Then
             On Error GoTo ErrHandler
         End If
@@ -147,6 +138,13 @@ ErrHandler:
         Return Table
     End Function
 
+    ''' <summary>Makes the given parameters a table's default columns, in the order given.</summary>
+    Private Sub SetAppDefaults(ByVal Table() As OutputParameter, ByVal ParamArray IDs() As Integer)
+        For i As Integer = 0 To IDs.Length - 1
+            Table(IDs(i)).AppDefault = i + 1
+        Next
+    End Sub
+
     ''' <summary>
     ''' Makes a slot a listed parameter named after a catalogue member (split into words). Text
     ''' values carry no units; numeric ones take the unit family their name stands for.
@@ -215,6 +213,9 @@ ErrHandler:
         For Each out As APIParamPipeOutput In [Enum].GetValues(GetType(APIParamPipeOutput))
             SetOutputParamFromName(Table(APIParamPipeOutputEquivalentInternalId(out)), out.ToString, APIParamPipeOutputType(out))
         Next
+        ' Default columns: a run's flow and pressures (mass flow, velocity and static pressure in and
+        ' out). The data file the catalogue once came from held the defaults; no code names others.
+        SetAppDefaults(Table, 4, 5, 6, 8, 9)
 
         ' Plain labels of the size, schedule and cost parameters, as UpdateOutputParamsForANS
         ' restores them when automated sizing is off.
@@ -247,6 +248,8 @@ ErrHandler:
         For Each out As APIParamJunctionCommonOutput In [Enum].GetValues(GetType(APIParamJunctionCommonOutput))
             SetOutputParamFromName(Table(APIParamJunctionCommonOutputEquivalentInternalId(out)), out.ToString, APIParamJunctionCommonOutputType(out))
         Next
+        ' Default columns: static and stagnation pressure in and the flow through the junction.
+        SetAppDefaults(Table, 1, 3, 29)
 
         ' IDs the junction input routine (SolveMod.GetJctInputVars) reads from the model data.
         For Each InputID As Integer In New Integer() {37, 38, 39, 40, 41, 43, 68}

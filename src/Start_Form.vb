@@ -1031,6 +1031,7 @@ Partial Friend Class Start_Form
 
     Private Sub InitialInfo()
 
+        FillOutputParamTablesFromCatalogue() ' they wait for the main window (SetUpOutputParamObjects)
         FORMMDI.Text = AFTAppName
 
         FORMMenus.tb_Help_About.Text = "&About " + AFTAppName + "..."

@@ -1065,8 +1065,12 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             If Not _hooked.Add(g) Then Return
             Dim t As TabControl = g.Tabs
             t.Font = If(AppearancePage.Header.Font IsNot Nothing AndAlso AppearancePage.Header.Font IsNot AppearanceObject.DefaultFont, AppearancePage.Header.Font, t.Font)
+            ' The view makes every document's control with itself (it loads a document only when shown
+            ' if asked to, which the program never does); Mono makes a page's controls only once the
+            ' page shows, so each page is shown once, unnoticed, as soon as the tabs are made.
+            AddHandler t.HandleCreated, Sub(s, e) t.BeginInvoke(Sub() MakePages(t))
             AddHandler t.Selecting, Sub(s, e)
-                                        If _switching OrElse e.TabPage Is Nothing Then Return
+                                        If _switching OrElse _making OrElse e.TabPage Is Nothing Then Return
                                         Dim d As BaseDocument = TryCast(e.TabPage.Tag, BaseDocument)
                                         If d Is Nothing Then Return
                                         If Not d.Allows(d.Properties.AllowActivate) Then
@@ -1079,7 +1083,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                                     End Sub
             ' A document is activated once its page shows: Mono raises Selected before it shows the page.
             AddHandler t.SelectedIndexChanged, Sub(s, e)
-                                                   If t.SelectedTab IsNot Nothing Then SetActive(TryCast(t.SelectedTab.Tag, BaseDocument))
+                                                   If t.SelectedTab IsNot Nothing AndAlso Not _making Then SetActive(TryCast(t.SelectedTab.Tag, BaseDocument))
                                                End Sub
             AddHandler t.Enter, Sub(s, e)
                                     If t.SelectedTab IsNot Nothing Then SetActive(TryCast(t.SelectedTab.Tag, BaseDocument))
@@ -1096,6 +1100,21 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                                            End Sub
             AddHandler g.Items.ItemAdded, Sub(s, e) PlaceDocument(e.Document)
             ApplyGroupSettings()
+        End Sub
+
+        Private _making As Boolean
+
+        Private Sub MakePages(t As TabControl)
+            Dim Shown As TabPage = t.SelectedTab
+            _making = True
+            Try
+                For Each tp As TabPage In t.TabPages
+                    If Not tp.Created Then t.SelectedTab = tp
+                Next
+                t.SelectedTab = Shown
+            Finally
+                _making = False
+            End Try
         End Sub
 
         Private Shared Function TabAt(t As TabControl, pt As Point) As BaseDocument

@@ -1,0 +1,278 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' The Run command from behind the licence check: MDI_Form.MNU_AnalysisRun's steps, then what
+''' SolveMod.StartSolver does after its licence re-check (CheckAppProtection, which stays in force
+''' in the program and ends it here, where no licence is granted). The same routines in the same
+''' order; tests of a run (steady, networks, transient) start here.
+''' </summary>
+Friend Module SolverStart
+
+    ''' <summary>
+    ''' Analysis > Run on the current model; False when the model was not ready to run. The run itself
+    ''' checks the licence twice more: the solver's timed re-check (ReCheckProtectionOnTime, whose
+    ''' failure ends every run "Protection Not Found") and ViewResults' CheckAppProtection on View
+    ''' Output. For the run the test therefore stands in the state a passed check leaves, a protection
+    ''' mode the checks accept, and restores "no protection" afterwards.
+    ''' </summary>
+    Friend Function RunModelBehindLicenceCheck() As Boolean
+        Dim OldMode = ProtectionMode
+        ProtectionMode = protectmodeEnum.protectmodeExempt
+        Try
+            Return RunModel()
+        Finally
+            ProtectionMode = OldMode
+        End Try
+    End Function
+
+    Private Function RunModel() As Boolean
+        ' MNU_AnalysisRun
+        If Not FORMMDI.ModelReady Then AutoConnectAll(False)
+        If FORMMDI.OnlyObjectsIncomplete() AndAlso Not FORMMenus.tb_View_ShowObjectStatus.Pressed Then ShowObjStatus(False)
+        If IsAutomatedSizingUsedAny() Then
+            If FORMMDI.gscAccess = gscAccessEnum.gscAccessUse Then Return False
+            SetOptControlStatus()
+        End If
+        If FORMMDI.ModelReady Then
+            If SystemData.VariableProperties = 1 Or SystemData.VariableProperties = 3 Then
+                Dim Multi As New AnalysisSetup.DataComplete
+                Multi.UpdateChecklistStatus_MultipleFluids()
+                If Not FORMMultiFluidWarnings.ShowForm_Renamed Then Return False
+            End If
+        Else
+            Dim Checklist As New AnalysisSetup.DataComplete
+            Checklist.UpdateChecklistStatus()
+            If Checklist.UpdateChecklistStatus_MultipleFluids() = AnalysisSetup.Status.Undefined OrElse Not FORMMDI.ModelReady Then Return False
+        End If
+        StartSolverAfterLicenceCheck()
+        Return True
+    End Function
+
+    ''' <summary>SolveMod.StartSolver from the line after CheckAppProtection to its end.</summary>
+    Friend Sub StartSolverAfterLicenceCheck()
+        Dim Cancel_Op As Boolean
+        FORMMDI.StopRecoveryFileTimer()
+        ErrorTrap = True
+        If IsAChempakFluidUsed(ComponentData.SystemData) Then
+            CheckChempakAvailability()
+            If ChempakStatus = 0 Then Exit Sub
+        End If
+        CheckTeeWyeArrangementsAndAskUser()
+        If FORMMDI.isJJproblem Then Exit Sub
+        If ToUpperAFT(ProjectName).Trim = "UNTITLED" And Not (DemoType = 1) Then
+            SaveProjectAsDialog(Cancel_Op, True)
+            If Cancel_Op Then Exit Sub
+        End If
+        ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
+        FORMWorkspace.UndoFlag = editEnum.EditNone
+        SolverError = SolverErrorEnum.NO_ERRORS
+        If CheckpointAppendMode = False Then
+            If (BatchMode = False) And (ComponentData.OutputData.IsThereOutput <> 0) Then
+                Graphics.ClearOutputWindows(True, True, True, Cancel_Op, False)
+                If Cancel_Op Then Exit Sub
+            Else
+                Graphics.ClearOutputWindows(True, True, False, False, False)
+            End If
+        Else
+            Graphics.ClearOutputDependentWindows()
+        End If
+        MessageManager.Clear()
+        If SolverError = SolverErrorEnum.CANCEL_SOLVER Then Exit Sub
+        RunCompleteFlag = 0
+        RunTerminatedTimeStep = 0
+        RunTerminatedTime = 0.0#
+        ComponentData.JctTagRegister.CleanUpDeletedTags()
+        ComponentData.PipeTagRegister.CleanUpDeletedTags()
+        GSCManager.ClearAllUnusedTags()
+        ReDim History(10000)
+        Dim Result As DialogResult
+        FORMSolutionProgress = New SolutionProgress_Form
+        With FORMSolutionProgress
+            .Paused = False
+            .Cancelled = False
+            .LST_Message.Items.Clear()
+            Select Case FORMMDI.PrimaryWindowActive
+                Case PrimaryWindowEnum.WORKSPACE_WINDOW : .ActiveFrm = FORMWorkspace
+                Case PrimaryWindowEnum.MODEL_DATA_WINDOW : .ActiveFrm = FORMInput
+                Case PrimaryWindowEnum.OUTPUT_WINDOW : .ActiveFrm = FORMOutput
+                Case PrimaryWindowEnum.GRAPH_RESULTS_WINDOW : .ActiveFrm = FormGraphTabber
+                Case PrimaryWindowEnum.VISUAL_REPORT_WINDOW : .ActiveFrm = FORMVisual
+                Case PrimaryWindowEnum.SIZING_WINDOW : .ActiveFrm = FORMSizingPanel
+            End Select
+            StartDateAndTime = Now.ToString()
+            GetType(SolveMod).GetField("VersionRunForArchive", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, GetAppVersionString(3))
+            CheckandUpdateSimulationEnd()
+            Result = FORMSolutionProgress.ShowDialog(FORMMDI)
+            If Result <> DialogResult.Cancel AndAlso Not BatchMode AndAlso (.ActiveFrm Is FORMOutput OrElse .ActiveFrm Is FORMWorkspace OrElse .ActiveFrm Is FormGraphTabber) Then
+                ExcelExportMgr.ExecuteExcelExport(FORMMDI, True)
+            End If
+            If FORMMDI.PrimaryWindowActive = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW And .ActiveFrm Is FormGraphTabber Then FORMMDI.SetActiveForm(FORMWorkspace)
+            FORMMDI.SetActiveForm(.ActiveFrm)
+            If Result = DialogResult.Cancel And Not SolverError = SolverErrorEnum.CANCEL_SOLVER_KEEP_OUTPUT Then ResetModelToOnCancel()
+            Do While .UseTimer And .TIM_Auto.Enabled
+                Application.DoEvents()
+            Loop
+            SolverCancelFlag = .Cancelled
+            Cancel_Op = .Cancelled
+        End With
+        DisposeControls(FORMSolutionProgress)
+        If SolutionData.UseLumpedMethodToInitialize AndAlso ActualMethodSelected > 0 Then SolutionData.SolutionMethod = ActualMethodSelected
+        If (Cancel_Op = False Or SolverError = SolverErrorEnum.CANCEL_SOLVER_KEEP_OUTPUT) And ComponentData.OutputData.IsThereOutput <> 0 Then
+            Output_Mod.ArrangeFormOutput()
+        ElseIf MultiScenarioOutputWarningExists Then
+            Output_Mod.ArrangeFormOutput()
+        Else
+            ComponentData.OutputData.IsThereOutput = 0
+            Graphics.ClearOutputWindows(False, False, False, False, True)
+            TransOutFile.CloseAndDeleteFile()
+        End If
+        If Cancel_Op = False And ComponentData.OutputData.IsThereOutput <> 0 Then
+            GetType(SolveMod).GetMethod("PrintExternal", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
+            LayerApplySelectedTextParameters(ComponentData.objtypesEnum.objtypeBoth, If(XTSEnabled, 0, -1))
+            If XTSEnabled Then FORMWorkspace.SetupSlider_WS(0)
+            Dim ColorMap As Integer = FORMMDI.WorkspaceLayers.CurrentColorMapLayerID
+            If ColorMap > 0 AndAlso ColorMapInfoByLayer.ContainsKey(ColorMap) Then
+                ColorMapInfoByLayer(ColorMap).ApplyMapOrAnimationToWorkspace(True)
+                FORMMDI.WorkspaceLayers.AnimLayerVisibleCheck()
+            End If
+            FORMMDI.WorkspaceLayers.setLayerUndefinedIcon()
+        End If
+        If FORMSolutionProgress IsNot Nothing Then FORMSolutionProgress.SolutionFormStatus = SolutionProgress_Form.solutionformEnum.solutionformDone
+        Erase History
+    End Sub
+
+    ''' <summary>The progress window's title and messages when the run ended.</summary>
+    Friend LastProgress As String
+
+    ''' <summary>
+    ''' Answers the windows of a run: the Save As window of an untitled model with ModelPath, and
+    ''' the progress window with View Output once the solver has finished.
+    ''' </summary>
+    Friend Function AnswerRun(ByVal ModelPath As String) As Func(Of Form, Boolean)
+        Return Function(F As Form) As Boolean
+                   If F.GetType().Name = "DialogForm" AndAlso F.Text = "Save As" Then
+                       AnswerFileDialog(F, ModelPath)
+                       Return True
+                   End If
+                   Dim Progress = TryCast(F, SolutionProgress_Form)
+                   If Progress Is Nothing Then Return False
+                   Dim Poll As New Timer With {.Interval = 200}
+                   AddHandler Poll.Tick, Sub()
+                                             ' The title ends in "..." while the solver runs.
+                                             If Progress.Text.EndsWith("...") Then Exit Sub
+                                             Poll.Stop()
+                                             Poll.Dispose()
+                                             LastProgress = Progress.Text & ": " & String.Join(" | ", Progress.LST_Message.Items.Cast(Of Object))
+                                             AnswerNested(Sub() Progress.BTN_ViewOutput.PerformClick())
+                                         End Sub
+                   Poll.Start()
+                   Return True
+               End Function
+    End Function
+
+End Module
+
+''' <summary>
+''' A steady run of a one-pipe gas model, built with the program's API on the workspace and the
+''' junctions' property windows, through the Run command to the Output window's tables and the
+''' pressure profile on Graph Results.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class SteadyRunTests
+
+    ' Hand calculation (isothermal Darcy-Weisbach with Colebrook) for air at 70 deg. F through 1000 ft
+    ' of 4 in pipe, roughness 0.0018 in, between static pressures 99.81 and 89.79 psia.
+    Private Const HandMassFlow As Double = 2.5853 ' lbm/s
+    Private Const HandMidPressure As Double = 94.935 ' psia at 500 ft: Sqrt((99.81^2 + 89.79^2) / 2)
+
+    Private Api As AFTAPI.AFTAPIService
+
+    ''' <summary>
+    ''' J1 (assigned pressure 100 psia, 70 deg. F) to J2 (90 psia) through P1, with air from the
+    ''' shipped standard fluid library, run through the Run command; View Output is pressed.
+    ''' </summary>
+    Private Sub RunOnePipeAirModel()
+        StartBehindLicenceCheck()
+        Api = New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 500, 200), [Is].Empty)
+        Assert.That(Api.AFTAPIAddPipe(1, 1, 2), [Is].Empty)
+        Api.AFTAPISetFluid(AFTAPI.RENVEVIAStandardFluids.Air1, 70 + 459.67)
+        For Jct As Integer = 1 To 2
+            ' The junction's property window: the fluid that enters there (the API has no such parameter).
+            FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(Jct)
+            Dim Cancel As Boolean
+            Dim FormLog = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+                                         Function(F)
+                                             Dim JForm = TryCast(F, AssignedPressure_Form)
+                                             If JForm Is Nothing Then Return False
+                                             JForm.CMB_Fluid.SelectedIndex = 0
+                                             JForm.BTN_OK.PerformClick()
+                                             Return True
+                                         End Function)
+            Assert.That(FormLog.Messages, [Is].Empty)
+            For Each Result In {Api.AFTAPISetAssignedPressureValue(Jct, AFTAPIParameters.APIParamJunctionAssignedPressureInput.PressureSet, If(Jct = 1, "100", "90"), "psia"),
+                                Api.AFTAPISetAssignedPressureValue(Jct, AFTAPIParameters.APIParamJunctionAssignedPressureInput.Temperature, "70", "deg. F"),
+                                Api.AFTAPISetJunctionCommonValue(Jct, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet")}
+                Assert.That(Result, Does.Contain("<error>None</error>"))
+            Next
+        Next
+        For Each Result In {Api.AFTAPISetPipeValue(1, AFTAPIParameters.APIParamPipeInput.Length, "1000", "feet"),
+                            Api.AFTAPISetPipeValue(1, AFTAPIParameters.APIParamPipeInput.ID, "4", "inches"),
+                            Api.AFTAPISetPipeValue(1, AFTAPIParameters.APIParamPipeInput.RoughnessVal, "0.0018", "inches")}
+            Assert.That(Result, Does.Contain("<error>None</error>"))
+        Next
+        Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "SteadyRun" & Guid.NewGuid().ToString("N") & ".aro")
+        Dim Log = RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(LastProgress, Does.StartWith("Solution Progress - Complete"))
+    End Sub
+
+    <TearDown>
+    Public Sub NewModel()
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew(), Nothing, DialogResult.No)
+    End Sub
+
+    Private Function PipeOutput(ByVal Parameter As AFTAPIParameters.APIParamPipeOutput, ByVal Units As String) As Double
+        Dim Result As String = Api.AFTAPIGetPipeOutputValue(1, Parameter, Units)
+        Dim Found = System.Text.RegularExpressions.Regex.Match(Result, "<value[^>]*>([^<]*)</value>")
+        Assert.That(Found.Success, Result)
+        Dim Value As Double
+        Assert.That(Double.TryParse(Found.Groups(1).Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Value), Result)
+        Return Value
+    End Function
+
+    ' F1: a one-pipe gas run agrees with the hand calculation (issue 33).
+    <Test>
+    Public Sub OnePipeGasRunAgreesWithHandCalculation()
+        RunOnePipeAirModel()
+        Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"), [Is].EqualTo(HandMassFlow).Within(0.5).Percent)
+        Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.PressureStaticInlet, "psia"), [Is].EqualTo(99.81).Within(0.5).Percent)
+        Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.PressureStaticOutlet, "psia"), [Is].EqualTo(89.79).Within(0.5).Percent)
+        Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.VelocityInlet, "feet/sec"), [Is].EqualTo(58.2).Within(0.5).Percent)
+        Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.VelocityOutlet, "feet/sec"), [Is].EqualTo(64.68).Within(0.5).Percent)
+        Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.ReynoldsNumberInlet, ""), [Is].EqualTo(809000.0).Within(0.5).Percent)
+        Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.FrictionFactor, ""), [Is].EqualTo(0.017).Within(0.5).Percent)
+    End Sub
+
+    ' F2: the Output window's pipe and junction tables show the run's flow and pressures by default.
+    <Test>
+    Public Sub OutputTablesShowTheFlowAndPressures()
+        RunOnePipeAirModel()
+        Dim Cell = Function(Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, Row As Integer, Header As String) As Double
+                       For Col As Integer = 1 To Grid.Cols - 1
+                           If System.Text.RegularExpressions.Regex.Replace(CStr(Grid.TextMatrix(0, Col)), "\s+", " ").StartsWith(Header) Then Return Double.Parse(CStr(Grid.TextMatrix(Row, Col)), Globalization.CultureInfo.InvariantCulture)
+                       Next
+                       Assert.Fail(Header & " is no column")
+                       Return 0
+                   End Function
+        Assert.That(Cell(FORMOutput.GRD_PipeOutput, 1, "Mass Flow"), [Is].EqualTo(HandMassFlow).Within(0.5).Percent)
+        Assert.That(Cell(FORMOutput.GRD_PipeOutput, 1, "Pressure Static Outlet"), [Is].EqualTo(89.79).Within(0.5).Percent)
+        Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 1, "Pressure Static Inlet"), [Is].EqualTo(99.81).Within(0.5).Percent)
+        Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Mass Flow Rate"), [Is].EqualTo(HandMassFlow).Within(0.5).Percent)
+    End Sub
+
+End Class
