@@ -159,7 +159,7 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eModelDataIDs
-    [Type]
+    [Type] = 102 ' the pump's model-data codes (Pump.24.vb jctpumplistItems; the list Pump.13.vb:20-65 passes): the cases run in that order, Type 102 (pump type) to NominalNPSH 129
     CurrentConfig
     ConfigName
     DesignFlowHead
@@ -195,7 +195,7 @@ Public Enum eModelDataIDs
     VapPMethod
     VapPUserAborB
     VapPUserC
-    NumPumps
+    NumPumps = 140 ' jctpumplistNumParallelPumps; then ImpellerSize 141 ... ShutoffFlow 149 (second event)
     ImpellerSize
     UseTransient
     FlowPressureActivationList
@@ -205,19 +205,19 @@ Public Enum eModelDataIDs
     AbsoluteTime
     ActivationFlow
     ShutoffFlow
-    CrackingPressure
-    ClosingPressure
-    PctSpeedProduced
-    QResetDelay
-    IntegralCheckValve
+    CrackingPressure = 210 ' Guessed: no case body; numbered past the pump's codes
+    ClosingPressure = 211 ' Guessed: no case body; numbered past the pump's codes
+    PctSpeedProduced = 212 ' Guessed: no case body; numbered past the pump's codes
+    QResetDelay = 213 ' Guessed: no case body; numbered past the pump's codes
+    IntegralCheckValve = 150 ' jctpumplistCheckValve; UserPropEditorPressureTypeName 151 (StagStaticRise, "Added Pressure Type")
     UserPropEditorPressureTypeName
-    ControlPressureStagnation
-    ControlIDText
+    ControlPressureStagnation = 214 ' Guessed: no case body; numbered past the pump's codes
+    ControlIDText = 152 ' jctpumpListControlSetting ("Control Discharge"); SlurryDerateType 154, SlurryEffDeratingType 155 ("Slurry Derating Method", "Efficiency Derating")
     ControlUserFunc
     SlurryDerateType
     SlurryEffDeratingType
-    SlurryEffDeratingOtherValue
-    SubmergedPump
+    SlurryEffDeratingOtherValue = 215 ' Guessed: no case body; numbered past the pump's codes
+    SubmergedPump = 156 ' jctpumplistSubmergedPump; Inertia 161, RatedSpeed 162, TransientModel 163, FourQuadResolution 164, BackwardsRotationAllowed 165
     UsePresetOperatingData
     DesignEfficiency
     DesignEfficiencyUserValue
@@ -227,56 +227,56 @@ Public Enum eModelDataIDs
     TransientModel
     FourQuadResolution
     BackwardsRotationAllowed
-    WaterPumpEquationType
-    NPSHWaterEquationType
-    FourQuadPartLoadHead
-    FourQuadPartLoadFlow
-    FourQuadPartLoadPwr
-    UserPumpCH
+    WaterPumpEquationType = 216 ' Guessed: no case body; numbered past the pump's codes
+    NPSHWaterEquationType = 217 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadHead = 218 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadFlow = 219 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadPwr = 220 ' Guessed: no case body; numbered past the pump's codes
+    UserPumpCH = 166 ' jctpumplistUserPumpCH; CQ 167, CE 168, FourQuadRatedConditions 169
     UserPumpCQ
     UserPumpCE
     FourQuadRatedConditions
-    CalcNPSHA
-    NeedToCalcNPSHNui
-    QMinPOR
-    QMaxPOR
-    PORCurveFitUserSourceType
+    CalcNPSHA = 221 ' Guessed: no case body; numbered past the pump's codes
+    NeedToCalcNPSHNui = 222 ' Guessed: no case body; numbered past the pump's codes
+    QMinPOR = 223 ' Guessed: no case body; numbered past the pump's codes
+    QMaxPOR = 224 ' Guessed: no case body; numbered past the pump's codes
+    PORCurveFitUserSourceType = 173 ' jctpumplistPORSource ("POR Settings")
     PORUserPORCorrectionLow
     PORUserPORCorrectionHigh
-    AORFlowLowData
-    AORLowFlowLimitData
-    AORFlowHighData
+    AORFlowLowData = 225 ' Guessed: no case body; numbered past the pump's codes
+    AORLowFlowLimitData = 226 ' Guessed: no case body; numbered past the pump's codes
+    AORFlowHighData = 176 ' jctpumplistAORSource ("AOR Settings": every AOR limit)
     AORUserSpeedCurveLow
     AORUserSpeedCurveHigh
     NPSHData
     PumpXYCurvePor
-    MinPumpSpeed
-    PumpMM_Available
-    PipingGroup
-    PipingGroupOrientation
-    PumpCategory
+    MinPumpSpeed = 182
+    PumpMM_Available = 227 ' Guessed: no case body; numbered past the pump's codes
+    PipingGroup = 183
+    PipingGroupOrientation = 228 ' Guessed: no case body; numbered past the pump's codes
+    PumpCategory = 184 ' then UpstreamJctForTakeoffflow 185 (PumpBleedLinking), PDAccHead 186
     UpstreamJctForTakeoffflow
     PDAccHead
-    PD_FlowrateType
-    PD_UserDefinedFlowRate
-    PD_ExhaustProcessFluid
-    PD_ExhaustVaporPressure
-    PD_BypassReliefValveSetPressure
-    TransientModelNoYes
+    PD_FlowrateType = 229 ' Guessed: no case body; numbered past the pump's codes
+    PD_UserDefinedFlowRate = 230 ' Guessed: no case body; numbered past the pump's codes
+    PD_ExhaustProcessFluid = 231 ' Guessed: no case body; numbered past the pump's codes
+    PD_ExhaustVaporPressure = 232 ' Guessed: no case body; numbered past the pump's codes
+    PD_BypassReliefValveSetPressure = 233 ' Guessed: no case body; numbered past the pump's codes
+    TransientModelNoYes = 188 ' jctpumplistPerformanceCurveUsed; TransientTypeText 189 (TransientType)
     TransientTypeText
-    NetPositiveSuctionHead
-    NetPositiveSuctionHeadAtUserQPercent
-    FourQuadEndFullFlowOrHead
-    CalculatedUserPumpNPSHr
-    FlowrateText
-    Bore
-    Stroke
-    RodLength
-    Heads
-    PD_ClearanceVolumePercent
-    PD_CrankEndClearanceVolumePercent
-    RPM
-    PDDeliveredHead
+    NetPositiveSuctionHead = 234 ' Guessed: no case body; numbered past the pump's codes
+    NetPositiveSuctionHeadAtUserQPercent = 235 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadEndFullFlowOrHead = 236 ' Guessed: no case body; numbered past the pump's codes
+    CalculatedUserPumpNPSHr = 237 ' Guessed: no case body; numbered past the pump's codes
+    FlowrateText = 238 ' Guessed: no case body; numbered past the pump's codes
+    Bore = 239 ' Guessed: no case body; numbered past the pump's codes
+    Stroke = 240 ' Guessed: no case body; numbered past the pump's codes
+    RodLength = 241 ' Guessed: no case body; numbered past the pump's codes
+    Heads = 242 ' Guessed: no case body; numbered past the pump's codes
+    PD_ClearanceVolumePercent = 243 ' Guessed: no case body; numbered past the pump's codes
+    PD_CrankEndClearanceVolumePercent = 244 ' Guessed: no case body; numbered past the pump's codes
+    RPM = 190 ' jctpumplistPDFlowRateType
+    PDDeliveredHead = 197 ' jctpumplistRefInletConditions ("Reference Inlet Conditions")
     PD_CylinderDesignMaxSpeed
     PD_CylinderDesignMaxHead
     PD_CylinderDesignMaxSpeedRatio
@@ -284,13 +284,15 @@ Public Enum eModelDataIDs
     PD_BypassPipeSizeUnits
     PD_BypassPipeLength
     PD_BypassPipeLengthUnits
-    TransientPumpSystemProperties
+    TransientPumpSystemProperties = 208 ' jctpumplistPDRecipCompressorSettings
 End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
 Public Enum Model_Data_ID
-    cmdMDTagIsInCurrentScenario
-    cmdMDTagIsCBADDEDINCurrentScenario
+    ' The pipe model-data codes, as MDParameterNames (the Model Data grid's codes, Pipe_Cls.11.vb and .13.vb,
+    ' matched case by case); members whose case sets nothing have no code there (guesses, marked).
+    cmdMDTagIsInCurrentScenario = -1 ' the pipe list's pseudo-entry -1, "_Exists in Scenario" (GetMDParamDictionary)
+    cmdMDTagIsCBADDEDINCurrentScenario ' no code shows it: a guess
     cmdMDName
     cmdMDTagNumberType
     cmdMDSpecialConditions
@@ -311,14 +313,14 @@ Public Enum Model_Data_ID
     cmdMDPipeFluidViscosityValue
     cmdMDPipeFluidVaporPressureValue
     cmdMDPipeFluidBulkModulusValue
-    cmdMDPipeVLEFlash
-    cmdMDPipeVLEMinPressure
-    cmdMDPipeVLETemp
-    cmdMDPipeHeatTransfer
+    cmdMDPipeVLEFlash ' no code shows it: a guess
+    cmdMDPipeVLEMinPressure ' no code shows it: a guess
+    cmdMDPipeVLETemp ' no code shows it: a guess
+    cmdMDPipeHeatTransfer = 25
     cmdMDPipeTambValue
     cmdMDPipeU
     cmdMDPipeInitialFlow
-    cmdMDPipeDIDC
+    cmdMDPipeDIDC ' no code shows it: a guess
     cmdMDPipeOptimizationStatus
     cmdMDPipeOptimizationRange
     cmdMDPipeConstraintCounts
@@ -332,18 +334,18 @@ Public Enum Model_Data_ID
     cmdMDPipeJunction
     cmdMDShownOnWksp
     cmdMDPipeShownInOutput
-    cmdMDPipelineSheetLayout
-    cmdMDPipeReportShown
-    cmdMDPipeQuick
-    cmdMDPipeCheck
-    cmdMDPipeInputSheet
-    cmdMDPipeAnimation
-    cmdMDPipeResultSheet
-    cmdMDPipeGraph
-    cmdMDPipeGraph2
-    cmdMDPipeGraph3
-    cmdMDPipeTechnical
-    cmdMDPipeDesignFactorHT
+    cmdMDPipelineSheetLayout ' no code shows it: a guess
+    cmdMDPipeReportShown ' no code shows it: a guess
+    cmdMDPipeQuick ' no code shows it: a guess
+    cmdMDPipeCheck ' no code shows it: a guess
+    cmdMDPipeInputSheet ' no code shows it: a guess
+    cmdMDPipeAnimation ' no code shows it: a guess
+    cmdMDPipeResultSheet ' no code shows it: a guess
+    cmdMDPipeGraph ' no code shows it: a guess
+    cmdMDPipeGraph2 = 161 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeGraph3 = 162 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeTechnical = 163 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeDesignFactorHT = 51
     cmdMDPipeDesignAlert
     cmdMDPipeDesignFactor
     cmdMDPipeDesignFactorLosses
@@ -352,62 +354,62 @@ Public Enum Model_Data_ID
     cmdMDPipeLengthSquare
     cmdMDPipeWidthSquare
     cmdMDPipeLengthHoriz
-    cmdMDPipeLengthHalf
-    cmdMDPipeLengthHeight
-    cmdMDPipeLengthVert
-    cmdMDPipeWidthQuarter
-    cmdMDPipeWidthHalf
-    cmdMDPipeWidthThreeQuarter
-    cmdMDPipeLengthQuarter
-    cmdMDPipeLengthThreeQuarter
-    cmdMDPipeLengthShell
+    cmdMDPipeLengthHalf = 164 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthHeight = 165 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthVert = 166 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeWidthQuarter = 167 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeWidthHalf = 168 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeWidthThreeQuarter = 169 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthQuarter = 170 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthThreeQuarter = 171 ' no code shows it: a guess, moved past the known codes
+    cmdMDPipeLengthShell = 66
     cmdMDPipeDiaShell
-    cmdMDPipeLength
-    cmdMDPipeWidth
+    cmdMDPipeLength ' no code shows it: a guess
+    cmdMDPipeWidth ' no code shows it: a guess
     cmdMDPipeResistance
-    cmdMDPipeResistanceInt
-    cmdMDPipeResistanceWall
-    cmdMDPipeResistanceIns1
-    cmdMDPipeResistanceIns2
-    cmdMDPipeResistanceIns3
-    cmdMDPipeResistanceExt
-    cmdMDPipeOpenPipe
-    cmdMDPipeClosedInputSheet
-    cmdMDPipeClosedCheck
-    cmdMDPipeClosedQuick
-    cmdMDPipeClosedResultSheet
-    cmdMDPipeClosedAdvancedReport
-    cmdMDPipeExpandDeclines
-    cmdMDPipeBGYes
-    cmdMDPipeBGNo
-    cmdMDPipeNPSHa
-    cmdMDPipeWavespeedSource
-    VM_Wavespeed
-    VM_Connector
-    VM_AmbientFluid
-    VM_AmbientVelocity
-    VM_HeatingMethod
-    VM_HTCWithHeatTraceU
-    VM_PowerPerLength
+    cmdMDPipeResistanceInt ' no code shows it: a guess
+    cmdMDPipeResistanceWall ' no code shows it: a guess
+    cmdMDPipeResistanceIns1 ' no code shows it: a guess
+    cmdMDPipeResistanceIns2 ' no code shows it: a guess
+    cmdMDPipeResistanceIns3 ' no code shows it: a guess
+    cmdMDPipeResistanceExt ' no code shows it: a guess
+    cmdMDPipeOpenPipe ' no code shows it: a guess
+    cmdMDPipeClosedInputSheet ' no code shows it: a guess
+    cmdMDPipeClosedCheck ' no code shows it: a guess
+    cmdMDPipeClosedQuick ' no code shows it: a guess
+    cmdMDPipeClosedResultSheet ' no code shows it: a guess
+    cmdMDPipeClosedAdvancedReport ' no code shows it: a guess
+    cmdMDPipeExpandDeclines = 121
+    cmdMDPipeBGYes ' no code shows it: a guess
+    cmdMDPipeBGNo ' no code shows it: a guess
+    cmdMDPipeNPSHa ' no code shows it: a guess
+    cmdMDPipeWavespeedSource = 136
+    VM_Wavespeed = 135
+    VM_Connector = 137
+    VM_AmbientFluid = 142
+    VM_AmbientVelocity = 141
+    VM_HeatingMethod = 146
+    VM_HTCWithHeatTraceU = 144
+    VM_PowerPerLength = 147
     VM_NumTurnsPerLen
-    VM_BuriedResistor
-    cmdMDPipeMStructBaseThicknessValue
+    VM_BuriedResistor = 143
+    cmdMDPipeMStructBaseThicknessValue = 130
     cmdMDPipeMStructBaseModulusValue
     cmdMDPipeMStructBasePoissonsValue
     cmdMDPipeMStructRestraint
     cmdMDPipeMStructRestraintValue
-    cmdMDPipeMStructRestraintCheck
-    cmdMDPipeMStructRestraintBuriedWC2
-    cmdMDPipeFillDrainHeader
-    cmdMDPipeFillDrainGasPressure
+    cmdMDPipeMStructRestraintCheck = 145
+    cmdMDPipeMStructRestraintBuriedWC2 = 156
+    cmdMDPipeFillDrainHeader = 157
+    cmdMDPipeFillDrainGasPressure = 159
     cmdMDPipeFillDrainGasTemperature
-    cmdMDPipeFillDrainVaporLiquidInterface
-    cmdMDPipeReferencePressure
-    cmdMDPipeZeroCostOptimize
-    cmdMDPipeIsJctConnector
-    cmdMDPipeServiceStart
+    cmdMDPipeFillDrainVaporLiquidInterface = 158
+    cmdMDPipeReferencePressure = 139
+    cmdMDPipeZeroCostOptimize = 110
+    cmdMDPipeIsJctConnector = 150
+    cmdMDPipeServiceStart = 101
     cmdMDPipeServiceEnd
-    cmdMDPipeScalingFactor
+    cmdMDPipeScalingFactor = 104
     cmdMDPipeScaleID
 End Enum
 
@@ -475,17 +477,19 @@ End Enum
 
 ''' <summary>Used in DesignRequirementMgr.vb.</summary>
 Public Enum UnitEnum
-    drICVCONST
-    drPCT
-    drIDELTAPRES
-    drIPRESSURE
-    drIPOWER
-    drIMFLOWRATE
-    drIPRESSUREGRADIENT
-    drITEMPERATURE
-    drIVELOCITY
-    drIFLOWRATE
-    drIEnthalpy
+    ' A design requirement's unit family (shown with GetCustomDisplayUnit, SizingDesignRequirements_UC.8.vb:419):
+    ' the family constants of the same names (GlobalDeclarations.vb:774-818).
+    drICVCONST = 31
+    drPCT = 22
+    drIDELTAPRES = 11
+    drIPRESSURE = 6
+    drIPOWER = 9
+    drIMFLOWRATE = 5
+    drIPRESSUREGRADIENT = 13
+    drITEMPERATURE = 7
+    drIVELOCITY = 3
+    drIFLOWRATE = 4
+    drIEnthalpy = 21
 End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
@@ -571,18 +575,21 @@ End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
 Public Enum FluidCurveType
-    functionLogTemplate
-    polynomialDataType
-    interpolatedDataType
-    functionMuType
-    angaretisDataType
-    andradeApproxDataType
-    vaporPressureFunctionType
-    davidsonHarrisonDataType
-    functionAwkTemplate
-    gsaDataType
-    muFunctionType
-    modifiedLogFunctionType
+    ' A fluid property's curve-fit code (curvefittypeEnums): the log function 10^(a + b/T + c log T ...)
+    ' -7, the viscosity function -6, the vapour pressure function -5, the fluid polynomial -3, X-Y data 2,
+    ' as the quick graph draws them (DBManage_Fluid_Form.vb:395-605, 821-828).
+    functionLogTemplate = -7
+    polynomialDataType = -3
+    interpolatedDataType = 2
+    functionMuType = -6
+    angaretisDataType = 4 ' Guessed
+    andradeApproxDataType = 5 ' Guessed
+    vaporPressureFunctionType = -5
+    davidsonHarrisonDataType = 7 ' Guessed
+    functionAwkTemplate = 8 ' Guessed
+    gsaDataType = 9 ' Guessed
+    muFunctionType = -6
+    modifiedLogFunctionType = -7
 End Enum
 
 ''' <summary>Used in AS_ParametricStudyUC.4.vb, AnalysisSetup/PulsationData.vb, AssignedPressure_Form.3.vb and 28 more.</summary>
@@ -639,70 +646,72 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.5.vb.</summary>
 Public Enum HTResistanceEnum
-    HTR_WALL
-    HTR_SOIL
-    HTR_EXTERN
+    HTR_WALL = 3 ' the pipe's resistance rows: 1 inner convection, 2 wall, 3-5 insulation layers, 6 outer convection (Pipe_Cls.11.vb:611-687); this one reads an insulation row's fields, 'the 3rd resistance' (Pipe_Cls.5.vb:233)
+    HTR_SOIL = 1 ' Guessed
+    HTR_EXTERN = 6 ' the outer convection row (Pipe_Cls.11.vb:683-687)
 End Enum
 
 ''' <summary>Used in Pipe_Cls.10.vb.</summary>
 Public Enum MDParameterNames
-    PipeName
-    Defined
-    ZeroLengthConnectorFlag
-    Length
-    HydraulicDiameter
-    Roughness
-    Losses
-    DesignFactor
-    DesignFactorForLosses
-    DesignFactorForHeatTransfer
-    ScaleFactor
-    ScaledHydraulicDiameter
-    NumParallel
-    InitFlow
-    ConnectedJunctions
-    Geometry
-    Material
-    Size
-    PipeType
-    HTModel
-    AmbientTemp
-    AmbientFluid
-    AmbientFluidVelocity
-    SpecifiedHeatFlux
-    HeatTraceType
-    HeatTraceFlux
-    HeatTracePowerPerLength
-    HeatTraceNumberTurns
-    InsulationData
-    BuriedData
-    OuterPipeID
-    InnerPipeOD
-    DuctWidth
-    DuctHeight
-    FlowArea
-    WettedPerimiter
-    CoilDiameter
-    SpecialCondition
-    NumDesignLimits
-    Visible
-    OnWorkspace
-    OnOutput
-    OnVisualReport
-    ShowEquivalentLengths
-    EquivalentLengthUnits
-    AutomatedSizingLevel
-    CommonSizeGroup
-    CandidateSet
-    DesignRequirementList
-    ZeroCostElementIntialize
-    CostLibrary
-    CostMult_Material
-    CostMult_Installation
-    CostMult_Maintenance
-    CostMult_Fittings
-    ServiceStartTime
-    ServiceEndTime
+    ' The pipe model-data codes (mvarMDParameters): the Model Data grid's column titles and values
+    ' (Pipe_Cls.13.vb, Pipe_Cls.11.vb), SetMDDefaults and ConvertI4MDParam; Model_Data_ID holds the same codes.
+    PipeName = 1
+    Defined = 10
+    ZeroLengthConnectorFlag = 150
+    Length = 7
+    HydraulicDiameter = 9
+    Roughness = 11
+    Losses = 13
+    DesignFactor = 53
+    DesignFactorForLosses = 54
+    DesignFactorForHeatTransfer = 51
+    ScaleFactor = 104
+    ScaledHydraulicDiameter = 105
+    NumParallel = 12
+    InitFlow = 28
+    ConnectedJunctions = 40
+    Geometry = 8
+    Material = 4
+    Size = 5
+    PipeType = 6
+    HTModel = 25
+    AmbientTemp = 26
+    AmbientFluid = 142
+    AmbientFluidVelocity = 141
+    SpecifiedHeatFlux = 27
+    HeatTraceType = 146
+    HeatTraceFlux = 144
+    HeatTracePowerPerLength = 147
+    HeatTraceNumberTurns = 148
+    InsulationData = 70
+    BuriedData = 143
+    OuterPipeID = 55
+    InnerPipeOD = 56
+    DuctWidth = 66
+    DuctHeight = 67
+    FlowArea = 57
+    WettedPerimiter = 58
+    CoilDiameter = 59
+    SpecialCondition = 3
+    NumDesignLimits = 52
+    Visible = 2
+    OnWorkspace = 41
+    OnOutput = 42
+    OnVisualReport ' no code shows it: a guess, the number after OnOutput, as Model_Data_ID.cmdMDPipelineSheetLayout
+    ShowEquivalentLengths = 154
+    EquivalentLengthUnits = 155
+    AutomatedSizingLevel = 30
+    CommonSizeGroup = 33
+    CandidateSet = 31
+    DesignRequirementList = 32
+    ZeroCostElementIntialize = 110
+    CostLibrary = 34
+    CostMult_Material = 35
+    CostMult_Installation = 37
+    CostMult_Maintenance = 38
+    CostMult_Fittings = 36
+    ServiceStartTime = 101
+    ServiceEndTime = 102
 End Enum
 
 ''' <summary>Used in Junction_Mod.2.vb.</summary>
@@ -1281,27 +1290,29 @@ End Enum
 
 ''' <summary>Used in CurveFit_Form.5.vb.</summary>
 Public Enum UnitTypesEnum
-    CompressorEfficiency_RENVEVIA
-    VolFlowRate_RENVEVIA
-    MassFlowRate_RENVEVIA
-    Velocity_RENVEVIA
-    AbsoluteOrDeltaHead_RENVEVIA
-    Absolute_Pressure_RENVEVIA
-    Differential_Pressure_RENVEVIA
-    CorrectedPower_RENVEVIA
-    Temperature_RENVEVIA
-    VolumetricFlowRateFlowFactor_RENVEVIA
-    KvLossFactor_RENVEVIA
-    HeatTransferRate_RENVEVIA
-    OverallHeatTranferCoefficient_RENVEVIA
-    Density_RENVEVIA
-    Enthalpy_RENVEVIA
-    Absolute_or_Kinematic_Viscosity_RENVEVIA
-    SpecificHeat_RENVEVIA
-    ThermalConductivity_RENVEVIA
-    Stress_RENVEVIA
-    ShearRate_RENVEVIA
-    Acceleration_RENVEVIA
+    ' Unit families (LoadUnitsInCombo, GetRENVEVIAInternalUnit): the family constants of the same
+    ' names (GlobalDeclarations.vb:774-818); efficiency and ratios are percent (22), head a length (0).
+    CompressorEfficiency_RENVEVIA = 22
+    VolFlowRate_RENVEVIA = 4
+    MassFlowRate_RENVEVIA = 5
+    Velocity_RENVEVIA = 3
+    AbsoluteOrDeltaHead_RENVEVIA = 0
+    Absolute_Pressure_RENVEVIA = 12
+    Differential_Pressure_RENVEVIA = 11
+    CorrectedPower_RENVEVIA = 9
+    Temperature_RENVEVIA = 7
+    VolumetricFlowRateFlowFactor_RENVEVIA = 31
+    KvLossFactor_RENVEVIA = 40
+    HeatTransferRate_RENVEVIA = 25
+    OverallHeatTranferCoefficient_RENVEVIA = 17
+    Density_RENVEVIA = 8
+    Enthalpy_RENVEVIA = 21
+    Absolute_or_Kinematic_Viscosity_RENVEVIA = 19
+    SpecificHeat_RENVEVIA = 16
+    ThermalConductivity_RENVEVIA = 15
+    Stress_RENVEVIA = 12 ' as a bulk modulus is shown (Pipe_Cls.11.vb:311)
+    ShearRate_RENVEVIA = 39
+    Acceleration_RENVEVIA = 41
 End Enum
 
 ''' <summary>Used in AnalysisSetup/ForcesData.vb.</summary>
@@ -1345,6 +1356,8 @@ End Enum
 
 ''' <summary>Used in OptionsUnitItems_UC.vb, Pipe_Cls.25.vb.</summary>
 Public Enum eUnitFamily
+    ' No family the code shows: the 45 families (0-44, SetUpUnitArray) hold no custom one and custom
+    ' units join any family (EditCustomUnit). A guess, past the families.
     Custom = 100
     Length = 0
     Diameter = 10
@@ -1376,29 +1389,31 @@ End Enum
 
 ''' <summary>Used in SolveMod.45.vb.</summary>
 Public Enum SolutionDataClass
-    FLOW_ABS_CHANGE
-    FLOW_REL_CHANGE
-    FLOW_ABS_OR_REL_CHANGE
-    FLOW_ABS_AND_REL_CHANGE
-    PRESS_ABS_CHANGE
-    PRESS_REL_CHANGE
-    PRESS_ABS_OR_REL_CHANGE
-    PRESS_ABS_AND_REL_CHANGE
-    TE_ABS_CHANGE
-    TE_REL_CHANGE
-    TE_ABS_OR_REL_CHANGE
-    TE_ABS_AND_REL_CHANGE
-    CONC_ABS_CHANGE
-    CONC_REL_CHANGE
-    CONC_ABS_OR_REL_CHANGE
-    CONC_ABS_AND_REL_CHANGE
-    RELAXATION_AUTOMATIC
-    METHOD_MACH_INCREMENT_MARCH
-    METHOD_LENGTH_INCREMENT_MARCH
-    METHOD_MACH_WITH_LENGTH_LIMIT
-    METHOD_LENGTH_WITH_MACH_LIMIT
-    METHOD_LUMPED_ADIABATIC
-    METHOD_LUMPED_ISOTHERMAL
+    ' Tolerance types 0 absolute, 1 relative, 2 either, 3 both (AS_ToleranceUC.vb:498-580); relaxation 0
+    ' automatic, 1 fixed (AS_IterationsUC.vb:517-519); methods the stored 2-7 (SolutionMethodEnum's comment).
+    FLOW_ABS_CHANGE = 0
+    FLOW_REL_CHANGE = 1
+    FLOW_ABS_OR_REL_CHANGE = 2
+    FLOW_ABS_AND_REL_CHANGE = 3
+    PRESS_ABS_CHANGE = 0
+    PRESS_REL_CHANGE = 1
+    PRESS_ABS_OR_REL_CHANGE = 2
+    PRESS_ABS_AND_REL_CHANGE = 3
+    TE_ABS_CHANGE = 0
+    TE_REL_CHANGE = 1
+    TE_ABS_OR_REL_CHANGE = 2
+    TE_ABS_AND_REL_CHANGE = 3
+    CONC_ABS_CHANGE = 0
+    CONC_REL_CHANGE = 1
+    CONC_ABS_OR_REL_CHANGE = 2
+    CONC_ABS_AND_REL_CHANGE = 3
+    RELAXATION_AUTOMATIC = 0
+    METHOD_MACH_INCREMENT_MARCH = 2
+    METHOD_LENGTH_INCREMENT_MARCH = 3
+    METHOD_MACH_WITH_LENGTH_LIMIT = 4
+    METHOD_LENGTH_WITH_MACH_LIMIT = 5
+    METHOD_LUMPED_ADIABATIC = 6
+    METHOD_LUMPED_ISOTHERMAL = 7
 End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
@@ -1487,17 +1502,20 @@ End Enum
 
 ''' <summary>Used in Pump.17.vb.</summary>
 Public Enum engineeringUnitEnum
-    de
-    da
-    dt
-    dd
-    dm
-    dk
-    dp
-    dl
-    di
-    dv
-    eff
+    ' Unit families of the pump's popup lines, as the pump window loads those units (Pump_Form.10.vb:24
+    ' diameter, .13.vb:412 pressure, .15.vb:382/435/453 length, mass flow and pressure difference,
+    ' .16.vb:158 volume flow); the others by the family constants' names (GlobalDeclarations.vb:774-818).
+    de = 10
+    da = 6
+    dt = 7
+    dd = 8
+    dm = 5
+    dk = 4
+    dp = 11
+    dl = 0
+    di = 10
+    dv = 2
+    eff = 22
 End Enum
 
 ''' <summary>Used in HeatExchanger_Form.13.vb, Tank.7.vb.</summary>
@@ -1657,10 +1675,10 @@ End Enum
 
 ''' <summary>Used in CostItem.vb.</summary>
 Public Enum optobjRefersToTypeEnum
-    optTargetObjCost
-    optTargetPipeMaterial
-    optTargetArc
-    optTargetCustomKBase
+    optTargetObjCost = 0 ' Guessed
+    optTargetPipeMaterial = 2 ' a pipe material's cost item, its reference in the name (CostItem.vb:769-786)
+    optTargetArc = 9 ' Guessed: no code shows it; off 2, the pipe material
+    optTargetCustomKBase = 3 ' Guessed
 End Enum
 
 ''' <summary>Used in AssignedFlow.vb, RENVEVIAGraphFunctions.3.vb, SOLVMOD2.vb.</summary>
@@ -1806,18 +1824,21 @@ End Enum
 
 ''' <summary>Used in Junction_Mod.8.vb.</summary>
 Public Enum BaseAreaSelectEnum
-    baseAreaUpPipe
-    baseAreaDownPipeReduced
-    baseAreaUpPipeReduced
-    baseAreaDownPipe
-    baseAreaUserArea
-    baseAreaUserDiam
+    ' The junction's base area type, BaseAreaTypeEnum's (first commit): 0 upstream, 1 downstream,
+    ' 2 user area, 3 user diameter, 4 upstream reduced, 5 downstream reduced (the last, as
+    ' LoadUserBaseAreaTypes' loop, Junction_Mod.8.vb:94, needs).
+    baseAreaUpPipe = 0
+    baseAreaDownPipeReduced = 5
+    baseAreaUpPipeReduced = 4
+    baseAreaDownPipe = 1
+    baseAreaUserArea = 2
+    baseAreaUserDiam = 3
 End Enum
 
 ''' <summary>Used in AreaChange.vb.</summary>
 Public Enum iTransitionOption
-    transContraction
-    transExpansion
+    transContraction = 2 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.4.vb:21-24), as ExpandContractTypeEnum
+    transExpansion = 1
 End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
@@ -1838,8 +1859,8 @@ End Enum
 
 ''' <summary>Used in Spray.9.vb.</summary>
 Public Enum ScenarioActionTypes
-    Compare
-    Save
+    Compare = 3 ' ActionType: 1 add set, 2 update, 3 compare, 4 delete (CommonStrings.vb:863); the data origin is set
+    Save = 4 ' on 4 as Bend.vb:2856 does
 End Enum
 
 ''' <summary>Used in Pipe_Form.9.vb.</summary>
@@ -1868,9 +1889,9 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
 Public Enum GSCGoalOperator
-    eEqual
-    eGreaterThanOrEqual
-    eLessThanOrEqual
+    eEqual = 2 ' the goal operators as the goal seek page writes them: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342)
+    eGreaterThanOrEqual = 1
+    eLessThanOrEqual = 3
 End Enum
 
 ''' <summary>Used in SolveMod.91.vb.</summary>
@@ -1957,10 +1978,10 @@ Public Enum ValveType
     Item2
     Item1
     Pressure
-    PRV
-    PSV
-    FCV
-    PDCV
+    PRV = 0 ' the control valve's ValveType as its window writes it (ControlValve_Form.9.vb:243-252)
+    PSV = 1
+    FCV = 2
+    PDCV = 3
 End Enum
 
 ''' <summary>Used in CurveFit_Form.15.vb, Junction_Mod.10.vb, Pipe_Cls.15.vb and 1 more.</summary>
@@ -2240,9 +2261,9 @@ End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
 Public Enum ExpandContractTypeEnum
-    juncExpansion
-    juncContraction
-    juncXXExpandContract
+    juncExpansion = 1 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.4.vb:21-24), 0 none (custom data, AreaChange.frm.vb:74)
+    juncContraction = 2
+    juncXXExpandContract = 0
 End Enum
 
 ''' <summary>Used in SolverLegObject.vb.</summary>
@@ -2480,16 +2501,18 @@ End Enum
 
 ''' <summary>Used in SolveMod.90.vb.</summary>
 Public Enum SolutionStatusEnum
-    PipeIsBad
-    BeforeSecondJctSolved
-    SecondJctSolved
-    JctIsBad
+    PipeIsBad = 8 ' SolutionStatus 0 solved, 8 a closed leg with no pressures, set on its pipes and junction (SolveMod.63.vb:444-614; SolveMod.36.vb:444-486)
+    BeforeSecondJctSolved = 1 ' Guessed
+    SecondJctSolved = 2 ' Guessed
+    JctIsBad = 8
 End Enum
 
 ''' <summary>Used in GSCGoal.vb, SolveMod.78.vb.</summary>
 Public Enum PumpControlTypeEnum
-    ConstantFlow
-    SpeedControl
+    ' The pump's ControlType, PumpCtrlTypeEnum's 0-6 (0 none: the speed runs, 1 volume flow, 2 mass flow,
+    ' 3/4 discharge, 5/6 suction), in the order SolveMod.86.vb:362-443 (diaPumpCtrl) takes them.
+    ConstantFlow = 0
+    SpeedControl = 0
     FlowControl
     FlowControlAtReversedPumps
     DischargePressureControl
@@ -2606,22 +2629,24 @@ End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum ecPumpTypeEnum
-    givenQ
-    BestEffPt
-    UsePumpCurves
-    FixedPressureRise
-    FixedHeadRise
+    ' PumpType, PumpTypeEnum's: 0 curve, 1 volume flow, 2 mass flow (the "assigned flow" pumps, GSCGoal.vb:918-920),
+    ' 3 fixed head rise, 4 fixed pressure rise.
+    givenQ = 1
+    BestEffPt = 2
+    UsePumpCurves = 0
+    FixedPressureRise = 4
+    FixedHeadRise = 3
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eOoperatingRegionSourceType
-    eUnDefined
-    eUserSpecified
+    eUnDefined = -1 ' PORSourceType: -1 not specified, 0 user, 1-4 HI 9.6.3, 610 API 610 (Pump.10.vb:702-716; PumpConfig.vb:188)
+    eUserSpecified = 0
     eHI963_ns_lt_4500
     eHI963_4500_lt_ns_lt_7000
     eHI963_7000_lt_ns_lt_10000
     eHI963_ns_gt_10000
-    eAPI610Operating
+    eAPI610Operating = 610
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -2650,8 +2675,8 @@ End Enum
 
 ''' <summary>Used in Pump.22.vb, SOLVMOD2.26.vb.</summary>
 Public Enum StagnationEnum
-    USE_STATIC
-    USE_STAGNATION
+    USE_STATIC = 1 ' the pump's Stagnation: 0 stagnation, 1 static pressure rise (Pump.17.vb:181-185; Pump.11.vb UserPropEditorPressureTypeName)
+    USE_STAGNATION = 0
     TotalTemp
 End Enum
 
@@ -2900,9 +2925,9 @@ End Enum
 
 ''' <summary>Used in SolveMod.84.vb, Valve_Cls.vb.</summary>
 Public Enum JctSpecialConditionEnum
-    JctSpecialConditionNone
-    jctSPECOpenCheckValve
-    jctSPECnone
+    JctSpecialConditionNone = 0 ' SpecialCondition codes (SpecCondEnum): 0 none, 1 closed, 2 open
+    jctSPECOpenCheckValve = 2
+    jctSPECnone = 0
 End Enum
 
 ''' <summary>Used in SolveMod.29.vb.</summary>
@@ -2973,12 +2998,13 @@ Public Enum specialConditionEnum
     ' Guessed: no code shows these codes (the numbers they had).
     noflowAFT = 0
     DisconnectedJunction = 3
-    specialConditionNone = 7
-    specialConditionFailedClosed = 8
-    specialConditionFailedOpen = 9
     specialConditionLinestart = 10
     specialConditionFailingPressureBoundary = 11
-    specialConditionIgnoreRelief = 12
+    ' The relief valve's list (ReliefValve.12.vb:164-166): 0 none, 2 failed open, 5 ignore; 1 closed.
+    specialConditionNone = 0
+    specialConditionFailedClosed = 1
+    specialConditionFailedOpen = 2
+    specialConditionIgnoreRelief = 5
     GSA = 16
     PMP_Off = 17
     SpecialConditionXTSPRV = 18
@@ -2988,15 +3014,16 @@ End Enum
 Public Enum optimizeflagEnum
     optFixed
     optLinked
-    JctDoNotIncludeCost
-    JctJustReportCost
-    JctIncludeSizingAndCost
-    optimizeflagNone
-    optimizeflagReportOnly
-    optimizeflagOnlyCategory
-    optimizeNone
-    optimizeCostReportOnly
-    optimizeAll
+    ' A junction's cost option: 0 not included, 2 cost report only, 3 all (Orifice_Form.4.vb:53-60; optlevelEnum).
+    JctDoNotIncludeCost = 0
+    JctJustReportCost = 2
+    JctIncludeSizingAndCost = 3
+    optimizeflagNone = 0
+    optimizeflagReportOnly = 2
+    optimizeflagOnlyCategory = 3
+    optimizeNone = 0
+    optimizeCostReportOnly = 2
+    optimizeAll = 3
 End Enum
 
 ''' <summary>Used in Bookmark.vb, DBCreate_Cost_Form.7.vb, DiagramTreeNodeDetailItem.vb and 1 more.</summary>
@@ -3437,8 +3464,8 @@ Public Enum CSTMTransient
     SINGLEEVENT
     PERIODICDUALEVENT
     SEQUANTIALDUALEVENT
-    None
-    IgnoreData
+    None = 0 ' TransientSpecialCondition: 0 none, 1 ignore (AssignedPressure.vb:2050-2054); AbsoluteTime above is 0-3 (ControlValve_Form.3.vb:278-284)
+    IgnoreData = 1
 End Enum
 
 ''' <summary>Used in GraphList_Form.3.vb, MDI_Form.23.vb, Tank_Form.8.vb.</summary>
@@ -3696,18 +3723,20 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.8.vb.</summary>
 Public Enum JReliefValveTypeEnum
-    Internal_Valve
-    Exit_Valve
-    Inline_Exit_Valve
+    Internal_Valve = 1 ' the relief valve's ValveType (ReliefValve.5.vb:160-165)
+    Exit_Valve = 2
+    Inline_Exit_Valve = 3
 End Enum
 
 ''' <summary>Used in SolveMod.35.vb.</summary>
 Public Enum HTCorrelationEnum
-    DittuBoelter
-    Gnielski
-    ChurchillBern
-    ChurchillChu_Horizontal
-    ChurchillChu_Vertical
+    ' Internal convection (HTResistance(1)): pipeIntConvectionEnum, 0 Dittus-Boelter, 1 Gnielinski; external
+    ' (HTResistance(6)): pipeExtConvectionEnum, 0 forced, 1 free horizontal, 2 free vertical.
+    DittuBoelter = 0
+    Gnielski = 1
+    ChurchillBern = 0
+    ChurchillChu_Horizontal = 1
+    ChurchillChu_Vertical = 2
 End Enum
 
 ''' <summary>Used in Junction_Mod.13.vb.</summary>
@@ -3827,47 +3856,48 @@ End Enum
 
 ''' <summary>Used in ChangeUnits_Form.vb, ComponentData.8.vb, CurveFit_Form.30.vb and 10 more.</summary>
 Public Enum UnitTypeENUM
-    UNITS_Length
-    UNITS_Mass_RateLbm
-    UNITS_Volume_Rate
-    DiameterUnitType
-    DiameterSmallUnitType
-    PressureUnitType
-    PressureHeadUnitType
-    PressureHeadLowUnitType
-    TemperatureUnitType
-    FlowrateUnitType
-    UnitTypeLength
-    utThrmCond
-    utSpecHeat
-    utLiqDensity
-    unittypeTime
-    unittypePRESSURE
-    utTIME
-    iNONE
-    Pressure
-    ABSPressure
-    DPPressure
-    Manometric
-    NegPressure
-    WaterPressure
-    PercentOpen
-    Ratio
-    Counter
-    Speed
-    Temperature
-    unittypeLubricatnts
-    unittypeCivil
-    unittypePipeline
-    unittypeducting
-    unittypeslurry
-    unittypeCompressedAir
-    iDiameter
-    iDensity
-    iLength
-    iTemperature
-    iArea
-    unittypeTemperature
+    ' Unit families: the family constants of the same names (GlobalDeclarations.vb:774-818).
+    UNITS_Length = 0
+    UNITS_Mass_RateLbm = 5
+    UNITS_Volume_Rate = 4
+    DiameterUnitType = 10
+    DiameterSmallUnitType = 10 ' the one diameter family
+    PressureUnitType = 6
+    PressureHeadUnitType = 45 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    PressureHeadLowUnitType = 46 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    TemperatureUnitType = 7
+    FlowrateUnitType = 47 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    UnitTypeLength = 0
+    utThrmCond = 15
+    utSpecHeat = 16
+    utLiqDensity = 8
+    unittypeTime = 24
+    unittypePRESSURE = 6
+    utTIME = 24
+    iNONE = -1 ' NO_UNITS
+    Pressure = 6
+    ABSPressure = 12
+    DPPressure = 11
+    Manometric = 48 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    NegPressure = 49 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    WaterPressure = 50 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    PercentOpen = 22
+    Ratio = 51 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    Counter = 52 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    Speed = 53 ' Guessed: no family of this name (the families are 0-44); numbered past them
+    Temperature = 7
+    unittypeLubricatnts = 0 ' the unit industries: the check boxes of OptionsUnitSystem_UC.vb:112-140 (0 petroleum to 4 slurry)
+    unittypeCivil = 1
+    unittypePipeline = 2
+    unittypeducting = 3
+    unittypeslurry = 4
+    unittypeCompressedAir = 34 ' Guessed: no code shows it
+    iDiameter = 10
+    iDensity = 8
+    iLength = 0
+    iTemperature = 7
+    iArea = 1
+    unittypeTemperature = 7
 End Enum
 
 ''' <summary>Used in Pipe_Cls.27.vb.</summary>
@@ -3931,10 +3961,10 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eTransientSpecialConditionType
-    SCUndefined
-    SCNone
-    SCIgnoreTransient
-    SCInfinitePipe
+    SCUndefined = -1 ' TransientSpecialCondition: -1 N/A, 0 none, 1 ignore, 2 infinite pipe (AssignedPressure.vb:2050-2058)
+    SCNone = 0
+    SCIgnoreTransient = 1
+    SCInfinitePipe = 2
 End Enum
 
 ''' <summary>Used in Output_Mod.7.vb.</summary>
@@ -4071,9 +4101,9 @@ End Enum
 
 ''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
 Public Enum SpecialJunctionEnum
-    METER_CV_no_flow
-    NORMAL_JUNCTION
-    JctIsReliefOpenedByUser
+    METER_CV_no_flow = 2 ' SpecialCondition codes (SpecCondEnum): 0 none, 2 open: the graph's ignored control valve is "not controlling and in Full Open state" (RENVEVIAGraphFunctions.6.vb:146-148; ControlValve.10.vb:164), then normal again
+    NORMAL_JUNCTION = 0
+    JctIsReliefOpenedByUser = 2
 End Enum
 
 ''' <summary>Used in SOLVMOD2.28.vb.</summary>
@@ -4100,10 +4130,10 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
 Public Enum RestraintEnum
-    rztRockGrout
-    rztRockFC
-    rztRockMat
-    rztBuriedWaveCheckConcrete
+    rztRockGrout = 7 ' the three rock restraints, 7-9, that take a rock rigidity (Pipe_Cls.11.vb:883)
+    rztRockFC = 8
+    rztRockMat = 9
+    rztBuriedWaveCheckConcrete = 10 ' the buried restraint with a wave speed increase (Pipe_Cls.11.vb:896)
 End Enum
 
 ''' <summary>Used in SolveMod.78.vb.</summary>
@@ -4238,8 +4268,8 @@ End Enum
 
 ''' <summary>Used in Dialog_Mod.2.vb.</summary>
 Public Enum ModelYesNoCancelEnum
-    modelNo
-    modelYes
+    modelNo = 0 ' SaveLastScenario: -1 yes, 0 no (UserOptions_Form.3.vb:704-707)
+    modelYes = -1
 End Enum
 
 ''' <summary>Used in TransientOutputFile_Cls.vb.</summary>
@@ -4411,8 +4441,8 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.vb.</summary>
 Public Enum ColorCodeByPipeGroup
-    CodeOff
-    CodeAll
+    CodeOff = 0 ' WorkspacePipeLinkColorMode: 0 off, -1 all (Workspace_Mod.vb:520-529, PrimaryWindowTools.4.vb:59-64)
+    CodeAll = -1
 End Enum
 
 ''' <summary>Used in Solver3.vb.</summary>
@@ -4700,7 +4730,7 @@ End Enum
 
 ''' <summary>Used in Bend_Form.5.vb.</summary>
 Public Enum darby3KLossTypeEnum
-    darby3KUser_Ktot
+    darby3KUser_Ktot = 16 ' the user 3-K of a bend (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser; Bend_Form.4.vb:293)
 End Enum
 
 ''' <summary>Used in CheckValve.vb.</summary>
@@ -4719,9 +4749,9 @@ End Enum
 
 ''' <summary>Used in SolveMod.8.vb.</summary>
 Public Enum ValvesumEnum
-    valvesumCV
-    valvesumReqCapacity
-    valvesumCStar
+    valvesumCV = 7 ' GetValveSumOutputVars' codes, valvesumOutputEnum's (7 Cv; SolveMod.62.vb:89 passes 4 for the pressure drop)
+    valvesumReqCapacity = 10 ' taken as the valve's flow area (SolveMod.8.vb:65-70): valvesumArea
+    valvesumCStar = 32 ' Guessed: no valve summary code of this name; numbered past valvesumOutputEnum's
 End Enum
 
 ''' <summary>Used in Solver3.vb.</summary>
@@ -4853,9 +4883,9 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
 Public Enum ReliefValveTypeConstants
-    Internal
-    [Exit]
-    InlineExit
+    Internal = 1 ' the relief valve's ValveType: 1 internal, 2 at exit, 3 inline exit (ReliefValve.5.vb:160-165, .9.vb:497-509)
+    [Exit] = 2
+    InlineExit = 3
 End Enum
 
 ''' <summary>Used in PumpSuggestForm.5.vb.</summary>
@@ -5026,8 +5056,8 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.31.vb.</summary>
 Public Enum JctreliefvalveEnum
-    outletopenreliefvalve
-    outletvalvevalve
+    outletopenreliefvalve = 2 ' the two exit types (ReliefValve.5.vb:160-165): at exit, open;
+    outletvalvevalve = 3 ' inline exit, with its back pressure and two pipes (SolveMod.11.vb:955)
 End Enum
 
 ''' <summary>Used in Bend_Form.4.vb.</summary>
@@ -5325,8 +5355,8 @@ End Enum
 
 ''' <summary>Used in TransientOutputFile.5.vb.</summary>
 Public Enum projectFluidEnum
-    projectFluidRP
-    projectFluidCP
+    projectFluidRP = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.2.vb:290-307)
+    projectFluidCP = 6
 End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
@@ -5367,13 +5397,13 @@ End Enum
 Public Enum ObjTypes
     objtypePipe
     objtypeJct
-    Branch
-    BranchPump
+    Branch = 1 ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331): BRANCH 1, PUMP 17 (the JctPump list)
+    BranchPump = 17
 End Enum
 
 ''' <summary>Used in Valve_Cls.vb.</summary>
 Public Enum normalJctSpecialConditionEnum
-    OpenValve
+    OpenValve = 2 ' SpecialCondition codes (SpecCondEnum): 0 none, 1 closed, 2 open; an open valve takes no loss (Valve_Cls.vb:209)
 End Enum
 
 ''' <summary>Used in Pipe_Mod.vb.</summary>
@@ -5618,8 +5648,8 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
 Public Enum ShowPipeOnWsp
-    HideBasic
-    ShowBasic
+    HideBasic = 0 ' ShowOnWorkspace: 0 not shown, 5 shown (Pipe_Cls.11.vb:514-518)
+    ShowBasic = 5
 End Enum
 
 ''' <summary>Used in Optimization_Mod.9.vb.</summary>
@@ -5646,8 +5676,8 @@ End Enum
 
 ''' <summary>Used in DBCreate_Cost_Form.13.vb.</summary>
 Public Enum RefersToTypeEnum
-    toPipeMatlSpec
-    toJunction
+    toPipeMatlSpec = 2 ' a cost group's RefersToType: 1 junction, 2 pipe material (CostMgr.vb:1170-1198)
+    toJunction = 1
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -5788,7 +5818,7 @@ End Enum
 
 ''' <summary>Used in Pump.14.vb.</summary>
 Public Enum PORSourceTypes
-    Not_Defined
+    Not_Defined = -1 ' PORSourceType -1 "Not Specified" (Pump.10.vb:703-704)
 End Enum
 
 ''' <summary>Used in Output_Mod.5.vb, Pipe_Cls.21.vb.</summary>
@@ -5809,8 +5839,8 @@ End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum OpTypeEnum
-    OpMinEL
-    OpMaxGT
+    OpMinEL = 3 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342): EL is <=, GT is >=
+    OpMaxGT = 1
 End Enum
 
 ''' <summary>Used in Start_Form.vb.</summary>
@@ -5939,8 +5969,8 @@ End Enum
 
 ''' <summary>Used in TransientOutputFile.7.vb.</summary>
 Public Enum FluidDataSource
-    Library
-    Refrigerants
+    Library = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.2.vb:290-307)
+    Refrigerants = 6
 End Enum
 
 ''' <summary>Used in SOLVMOD2.29.vb.</summary>
@@ -6187,10 +6217,10 @@ End Enum
 
 ''' <summary>Used in AS_EnvironmentalProperties_GasUC.vb, Output_Mod.3.vb.</summary>
 Public Enum AccelerationSourceEnum
-    LinearAcceleration
-    RotationalAcceleration
-    accel_gravitational
-    accel_rotational
+    LinearAcceleration = 0 ' AccelerationSource: 0 gravitational, 1 rotational (AS_Fluid_GasUC.2.vb:291-294), as acceleration
+    RotationalAcceleration = 1
+    accel_gravitational = 0
+    accel_rotational = 1
 End Enum
 
 ''' <summary>Used in Tank_Form.7.vb.</summary>
@@ -6234,14 +6264,14 @@ End Enum
 
 ''' <summary>Used in Bend_Form.7.vb, HeatExchanger.11.vb, Pipe_Cls.5.vb and 1 more.</summary>
 Public Enum roughnessTypeEnum
-    rtABSOLUTE
-    rtRELATIVE
-    rtCHW
-    rtFF
-    rtFRICTIONLESS
-    rtASBESTOS
-    rtGLASS
-    rtCONSTANT_RESISTANCE
+    rtABSOLUTE = 0 ' the stored roughness codes, as Pipe_Cls.RoughnessTypeEnum (Pipe_Cls.RoughnessType.vb)
+    rtRELATIVE = 1
+    rtCHW = 3
+    rtFF = 4
+    rtFRICTIONLESS = 7
+    rtASBESTOS = 5
+    rtGLASS = 6
+    rtCONSTANT_RESISTANCE = 10
     Roughness_Table = 3 ' Hazen-Williams: the fitting tables take the pipe's C where RoughnessType is 3 (Valve_Cls_A.vb, Valve.10.vb)
     roughnessTypeADIP = 3
     UserEquivSandRough = 10
@@ -6265,7 +6295,7 @@ Public Enum pumpFlowTypeEnum
     LINEAR
     MASSFLOW
     PumpFlowTypeMass
-    Volume
+    Volume = 0 ' RunoutFlowType: ParameterData.FlowType, 0 volume (FLOWTYPE_VOL_FLOW), 1 mass (Pump_Form.6.vb:222)
 End Enum
 
 ''' <summary>Used in SolveMod.67.vb.</summary>
@@ -6299,9 +6329,9 @@ End Enum
 
 ''' <summary>Used in AS_SolutionMethodUC.4.vb, ComponentData.11.vb.</summary>
 Public Enum relaxationtypeEnum
-    relaxationtypeDefault
-    AutomaticRelax
-    FixedRelax
+    relaxationtypeDefault = 0 ' RelaxationType: 0 automatic, 1 fixed (AS_SolutionMethodUC.3.vb:243-252, AS_IterationsUC.vb:517-519)
+    AutomaticRelax = 0
+    FixedRelax = 1
 End Enum
 
 ''' <summary>Used in SOLVMOD2.12.vb, SOLVMOD2.5.vb.</summary>
@@ -7254,7 +7284,7 @@ End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
 Public Enum FluidPropertyCalcTypeEnum
-    fluidPropertyConductivity
+    fluidPropertyConductivity = 3 ' fluidPropertyTypeEnum's, as the lines beside it pass (DBManage_Fluid_Form.vb:1223, 1348)
 End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.3.vb, RefProp.vb.</summary>
@@ -7570,7 +7600,7 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.35.vb.</summary>
 Public Enum AFTTipTypes
-    CalcJSPL_dB
+    CalcJSPL_dB = 69 ' the junction output number of the sound power level (AFTAPIParameters.7.vb:587)
 End Enum
 
 ''' <summary>Used in Separator.vb.</summary>

@@ -153,17 +153,23 @@ Public Class EnumNumbersTests
         End With
     End Sub
 
-    ' A check valve's and a relief valve's window shows the Kv loss model its junction holds (7,
-    ' the code the junctions' own code writes and lists) and writes it back on OK.
+    ' A valve window shows the codes its junction holds, as the junction's own code writes and
+    ' lists them, and writes them back on OK: a check valve's and a relief valve's Kv loss model
+    ' (7), a relief valve at an exit (2), a flow control valve (2).
     <Test>
-    Public Sub ValveWindowsKeepTheLossModelTheyShow()
+    Public Sub ValveWindowsShowAndKeepTheirJunctionsCodes()
         StartBehindLicenceCheck()
         Dim Cancel As Boolean
-        For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE}
+        For Each Kind In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE}
             Dim Index As Integer = BuildTwoPipeModel(Kind)
-            Dim Loss As Object = JctObj(Index).SpecificJunctionType
-            Loss.LossType = 7
-            Loss.LossValueUser = 20
+            Dim Valve As Object = JctObj(Index).SpecificJunctionType
+            If Kind = JunctionTypeEnum.CONTROL_VALVE Then
+                Valve.ValveType = 2
+            Else
+                Valve.LossType = 7
+                Valve.LossValueUser = 20
+                If Kind = JunctionTypeEnum.RELIEF_VALVE Then Valve.ValveType = 2
+            End If
             Dim Checked As Boolean
             FORMWorkspace.WorkspaceJctIndex = Index
             Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
@@ -171,7 +177,9 @@ Public Class EnumNumbersTests
                     If TypeOf F Is CheckValve_Form Then
                         Checked = CType(F, CheckValve_Form).OPT_Loss_KvConstant.Checked
                     ElseIf TypeOf F Is ReliefValve_Form Then
-                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked
+                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked And CType(F, ReliefValve_Form).OPT_ValveType_Exit.Checked
+                    ElseIf TypeOf F Is ControlValve_Form Then
+                        Checked = CType(F, ControlValve_Form).OPT_ValveType_FCV.Checked
                     Else
                         Return False
                     End If
@@ -180,13 +188,18 @@ Public Class EnumNumbersTests
                 End Function)
             Assert.That(Log.Failure, [Is].Null, Kind.ToString())
             Assert.That(Checked, [Is].True, Kind.ToString())
-            Assert.That(JctObj(Index).SpecificJunctionType.LossType, [Is].EqualTo(7), Kind.ToString())
+            If Kind = JunctionTypeEnum.CONTROL_VALVE Then
+                Assert.That(JctObj(Index).JControlValve.ValveType, [Is].EqualTo(2), Kind.ToString())
+            Else
+                Assert.That(JctObj(Index).SpecificJunctionType.LossType, [Is].EqualTo(7), Kind.ToString())
+            End If
             ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
         Next
     End Sub
 
-    ' The solver takes a valve's Cv as the user entered it and converts a Kv (Cv_From_K_Arrow),
-    ' with no estimate from the flow.
+    ' The solver set-up gives a valve with no special condition its own loss value (an open
+    ' valve, special condition 2, would take none), and the solver takes that Cv as the user
+    ' entered it and converts a Kv (Cv_From_K_Arrow), with no estimate from the flow.
     <Test>
     Public Sub SolverTakesTheValvesOwnCvOrKv()
         StartBehindLicenceCheck()
@@ -196,10 +209,63 @@ Public Class EnumNumbersTests
         For Each Code In {0, 7}
             JctObj(Index).JValve.LossType = Code
             JctObj(Index).JValve.LossValueUser = 20
+            JctObj(Index).JValve.SetupInitialSolverData(analysisTypeEnum.analysisTypeSteady)
+            Assert.That(JctObj(Index).JValve.LossValue(diaChangeEnum.diaSolver), [Is].EqualTo(20), Code.ToString())
             Dim Cv As Single = Cv_From_K_Arrow(Index, -1, Estimated)
             Assert.That(Estimated, [Is].False, Code.ToString())
             Assert.That(Cv, [Is].EqualTo(If(Code = 0, 20.0F, Kv_To_Cv(20))).Within(0.001), Code.ToString())
         Next
+    End Sub
+
+    ' The solver's sound power level check (CheckSoundPowerLevel) reads the junction output it
+    ' names (69) and posts its warning as a message type the message manager keeps.
+    <Test>
+    Public Sub SoundPowerWarningReachesTheMessages()
+        StartBehindLicenceCheck()
+        Dim Index As Integer = BuildTwoPipeModel(JunctionTypeEnum.BRANCH)
+        Dim Shown As Integer = ComponentData.JctOutputParams(69).DisplayStatus
+        Try
+            ComponentData.JctOutputParams(69).DisplayStatus = 1
+            JctObj(Index).SoundPowerLevel = 160
+            MessageManager.Clear()
+            CheckSoundPowerLevel()
+            Assert.That(MessageManager.GetAllMessages(), Has.Some.Contains(JctObj(Index).NumberAndName(True, 1, False)))
+        Finally
+            ComponentData.JctOutputParams(69).DisplayStatus = Shown
+            MessageManager.Clear()
+        End Try
+    End Sub
+
+    ' A scenario's junction line, rebuilt with no parent as an older model file's scenario is
+    ' (Scenario.11.vb: BuildJctScenarioData with ActionType 4, delete), keeps its own data: the
+    ' ActionType codes 1 add, 2 update, 3 compare, 4 delete of CommonStrings.CompareDataString.
+    <Test>
+    Public Sub ScenarioJunctionLineRebuiltWithoutParentKeepsItsData()
+        StartBehindLicenceCheck()
+        Dim Jct As New JunctionCommon
+        Jct.InitializeJctType(JunctionTypeEnum.BRANCH)
+        Jct.Name = "Jct seven"
+        Jct.Elevation = 12.5F
+        Dim Line As String = CStr(Jct.BuildData())
+        Dim Rebuilt As String = ComponentData.ScenarioMgr.BuildJctScenarioData(4, "", Line, "")
+        Dim Read As New JunctionCommon
+        Read.ParseData(Rebuilt)
+        Assert.That(Read.Name, [Is].EqualTo("Jct seven"))
+        Assert.That(Read.Elevation, [Is].EqualTo(12.5F))
+    End Sub
+
+    ' Scenario comparison and the property editor read an object's model data by the codes its
+    ' list gives (GetMDParamDictionary): a pump's 102 type and 154 slurry derating method
+    ' (Pump.13.vb), a new pipe's 41 and 42, shown on the workspace (5) and in the output (-1).
+    <Test>
+    Public Sub ModelDataCodesReadTheObjectsOwnValues()
+        StartBehindLicenceCheck()
+        Dim Index = BuildTwoPipeModel(JunctionTypeEnum.PUMP)
+        Assert.That(JctObj(Index).GetMDParameterValue(102, JunctionTypeEnum.PUMP), [Is].EqualTo("Comp./Fan Curve"))
+        Assert.That(JctObj(Index).GetMDParameterValue(154, JunctionTypeEnum.PUMP), [Is].EqualTo("None - Do Not Derate"))
+        Dim Pipe = PipeObj(PipeIndexFromTag(1))
+        Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnWorkspace), [Is].EqualTo("Shown"))
+        Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnOutput), [Is].EqualTo("Shown"))
     End Sub
 
 End Class
