@@ -252,9 +252,11 @@ Friend Class GraphDataMultiGraph_Form
     End Sub
 
     ''' <summary>
-    ''' Offers a unit (by name and index) for the parameters of unit family UnitType.
+    ''' Offers a unit (by name and index) for the parameters of unit family UnitType. The callers
+    ''' pass names as LoadUnitsInDictionary gives them, "display~internal": the internal name is kept.
     ''' </summary>
     Friend Sub UnitsAdd(ByVal Name As String, ByVal Value As Integer, ByVal UnitType As Integer)
+        Name = Name.Substring(Name.LastIndexOf("~"c) + 1)
         For Each r As DataRow In ParametersAndUnits.Tables(1).Rows
             If CStr(r("Unit")) = Name AndAlso CInt(r("UnitType")) = UnitType Then Exit Sub
         Next

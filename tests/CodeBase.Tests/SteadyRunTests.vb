@@ -275,4 +275,29 @@ Public Class SteadyRunTests
         Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Mass Flow Rate"), [Is].EqualTo(HandMassFlow).Within(0.5).Percent)
     End Sub
 
+    ' F3: Graph Results plots the static pressure along the pipe, and only that (no maximum or minimum series).
+    <Test>
+    Public Sub ProfileGraphPlotsThePressureAlongThePipe()
+        RunOnePipeAirModel()
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_GraphResults.PerformClick()
+                                     With FORMGraphData.tvw_ProfileParameters
+                                         ' The parameter cell's list: Pressure Static.
+                                         .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
+                                         .tvw_Params.FocusedColumn = .clParameter
+                                         .tvw_Params.ShowEditor()
+                                         Dim Editor = CType(.tvw_Params.ActiveEditor, ComboBox)
+                                         Editor.SelectedIndex = Editor.FindStringExact("Pressure Static")
+                                         .tvw_Params.CloseEditor()
+                                     End With
+                                     FORMGraphData.chklst_ProfilePipes.SetItemChecked(0, True)
+                                     FORMGraphData.btn_Apply.PerformClick()
+                                 End Sub, Nothing)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Dim Profile = FORMGraph.GetGraphs().Single().GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series).Single()
+        Dim Middle = Profile.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Single(Function(P) P.NumericalArgument = 500)
+        Assert.That(Middle.Values(0), [Is].EqualTo(HandMidPressure).Within(0.5).Percent)
+    End Sub
+
 End Class

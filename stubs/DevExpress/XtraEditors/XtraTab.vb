@@ -465,6 +465,7 @@ Namespace DevExpress.XtraTab
             _syncing += 1
             Try
                 Dim selected As TabPage = SelectedTab
+                Dim shownIndex As Integer = SelectedIndex
                 Dim visible As New List(Of TabPage)
                 For Each p As XtraTabPage In _pages
                     If p.PageVisible Then visible.Add(p)
@@ -484,6 +485,12 @@ Namespace DevExpress.XtraTab
                     _pendingSelection = Nothing
                 End If
                 If selected IsNot Nothing AndAlso MyBase.TabPages.Contains(selected) AndAlso SelectedTab IsNot selected Then SelectedTab = selected
+                ' Mono shows a page only when the selected index changes: a page that the sorting moved to
+                ' the selected index would stay hidden, so the index is chosen afresh.
+                If IsHandleCreated AndAlso SelectedTab IsNot Nothing AndAlso SelectedTab IsNot selected AndAlso SelectedIndex = shownIndex Then
+                    SelectedIndex = -1
+                    SelectedIndex = shownIndex
+                End If
             Finally
                 _syncing -= 1
             End Try
