@@ -9,11 +9,15 @@ Imports System.Windows.Forms
 Friend Module SolverStart
 
     ''' <summary>
-    ''' Analysis > Run on the current model; False when the model was not ready to run. The run itself
-    ''' checks the licence twice more: the solver's timed re-check (ReCheckProtectionOnTime, whose
-    ''' failure ends every run "Protection Not Found") and ViewResults' CheckAppProtection on View
-    ''' Output. For the run the test therefore stands in the state a passed check leaves, a protection
-    ''' mode the checks accept, and restores "no protection" afterwards.
+    ''' Analysis > Run on the current model; False when the model was not ready to run.
+    ''' The one place a test sets the protection mode, for the run only: past StartSolver's check the
+    ''' run checks the licence twice more, at points no test can step past by calling what follows
+    ''' them. The solver's timed re-check sits inside its iteration loop (SolveMod.49.vb, after each
+    ''' pass: RightsManagement_Mod.ReCheckProtectionOnTime, which in "no protection" mode spoils
+    ''' ProtectCheckTime, so SendFinalMessages ends every run PROTECTION_ERROR), and View Output's
+    ''' CheckAppProtection sits in the middle of ViewResults (SolveMod.58.vb), where no licence ends
+    ''' the program. So the run stands in the state a passed check leaves, the exempt mode both checks
+    ''' accept; the program's checks are unchanged, and "no protection" is put back in Finally.
     ''' </summary>
     Friend Function RunModelBehindLicenceCheck() As Boolean
         Dim OldMode = ProtectionMode
