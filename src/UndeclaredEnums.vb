@@ -1889,16 +1889,19 @@ End Enum
 
 ''' <summary>Used in JunctionMorph_Mod.vb, Pipe_Cls.17.vb, Pipe_Cls.2.vb and 1 more.</summary>
 Public Enum GeometryEnum
-    CylinderType
-    RectangularTankType
-    DuctType
-    OpenChannelFlowType
-    geometryCollection
-    geometryCylinder
-    geometrySpecifyAreaAndDepth
-    geometrySpecifyAreaFreeSurface
-    geometryWindTunnel
-    geoTunnelRect
+    ' A pipe's Geometry codes (GlobalDeclarations.PipeGeomEnum: 0 cylindrical, 1 annulus, 2
+    ' non-cylindrical by area and wetted perimeter, 3 helical coil, 4 rectangular duct; the Model Data
+    ' grid shows each one's dimensions by them, Pipe_Cls.11.vb:545-600), by what each branch does.
+    CylinderType = 0 ' the ID alone (Pipe_Cls.22.vb IDChange)
+    RectangularTankType = 1 ' Guessed: no pipe geometry of this name; kept where it was
+    DuctType = 4 ' width and height give the area and hydraulic diameter
+    OpenChannelFlowType = 2 ' area and wetted perimeter
+    geometryCollection = 5 ' Guessed: no pipe geometry of this name; past the codes (it was 4, the duct's)
+    geometryCylinder = 0 ' a circle on the reduced hydraulic diameter (Pipe_Cls.17.vb)
+    geometrySpecifyAreaAndDepth = 1 ' pi/4 (outer^2 - inner^2): the annulus
+    geometrySpecifyAreaFreeSurface = 2 ' the given area unchanged
+    geometryWindTunnel = 4 ' the solver's duct width and height
+    geoTunnelRect = 4 ' resized through DuctSizeChange (Pipe_Cls.2.vb), which takes Geometry 4 (Pipe_Cls.29.vb:417)
     AreaUnit = 1 ' unit family index (Units_Mod.9.vb)
 End Enum
 

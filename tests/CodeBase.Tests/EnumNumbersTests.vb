@@ -290,4 +290,19 @@ Public Class EnumNumbersTests
         Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnOutput), [Is].EqualTo("Shown"))
     End Sub
 
+    ' A pipe's geometry code picks how its sizes give its flow diameter (IDChange): a non-cylindrical
+    ' pipe (2) of 2 sq. ft flow area and 6 ft wetted perimeter has the hydraulic diameter 4A/P.
+    <Test>
+    Public Sub NonCylindricalPipeTakesItsHydraulicDiameter()
+        StartBehindLicenceCheck()
+        Dim Pipe As New Pipe_Cls
+        Pipe.Geometry = 2
+        Pipe.NonCylinderDimension1 = 2
+        Pipe.NonCylinderDimension1Units = "feet2"
+        Pipe.NonCylinderDimension2 = 6
+        Pipe.NonCylinderDimension2Units = "feet"
+        Pipe.IDUnits = "feet"
+        Assert.That(Pipe.IDFeet(diaChangeEnum.diaInput), [Is].EqualTo(4 * 2 / 6).Within(0.0001))
+    End Sub
+
 End Class
