@@ -7036,7 +7036,9 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb.</summary>
 Public Enum PipeParamEnum
-    pipeparamSegmentVelocity
+    ' The profile parameter list's default row value (GraphData_Form.19.vb): its values are the
+    ' PipeProfileParameters indexes, whose "Velocity" entry is GraphProfileVelocity (Graphics.vb).
+    pipeparamSegmentVelocity = GraphProfileEnum.GraphProfileVelocity
 End Enum
 
 ''' <summary>Used in SOLVMOD2.29.vb.</summary>
