@@ -41,8 +41,8 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in SOLVMOD2.30.vb.</summary>
     Public Enum ConnectionEndEnum
-        connInlet
-        connOutlet
+        connInlet = 1 ' a junction's pipe slots PipeIndex(1), PipeIndex(2) ("inlet pipe 1", SOLVMOD2.30.vb:246; SolveMod.86.vb:177-181)
+        connOutlet = 2
     End Enum
     ''' <summary>Used in ExcelExportManager.9.vb.</summary>
     Public Enum ConstraintIndexEnum
@@ -147,8 +147,10 @@ Partial Module ComponentData
     End Enum
     ''' <summary>Used in SOLVMOD2.30.vb.</summary>
     Public Enum JunctionLossesType
-        KFACTOR
-        Cv
+        ' Valve LossType 0 Cv, 7 Kv (losstypeEnum): SonicFlowWithCvKv takes the first branch's value as the
+        ' Cv itself and converts the second's with Kv_To_Cv (SOLVMOD2.30.vb:58-98).
+        KFACTOR = 0
+        Cv = 7
         BrooksFlowRate
         GPSASTD787
     End Enum

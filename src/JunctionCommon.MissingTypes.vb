@@ -68,7 +68,9 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in HeatExchanger.5.vb.</summary>
     Public Enum JncParamPos
-        HT_TYPE_OF_LOSS
+        ' The heat exchanger's model-data codes (jctheatexchlistItems, HeatExchanger.12.vb:10-60), in their
+        ' order: 102 loss model ... 132 reference density, 136 transient special condition ... 148.
+        HT_TYPE_OF_LOSS = 102
         HT_USER_LOSS
         HT_FLOW_TYPE_OR_PRESS_LOSS
         HT_CURVE_FIT_TYPE
@@ -164,10 +166,12 @@ Partial Class JunctionCommon
     End Enum
     ''' <summary>Used in ControlValve.3.vb, SolveMod.62.vb.</summary>
     Public Enum SpecialConditionEnum
-        isClosed
-        isOpen
-        isFixed
-        specialconOTempClosedValve
+        ' The control valve's special conditions (ControlValve.10.vb:155-168, SpecCondEnum): 0 none, 1 closed,
+        ' 2 fully open (no control), 6 fully open, never control.
+        isClosed = 1
+        isOpen = 2
+        isFixed = 6
+        specialconOTempClosedValve = 9 ' Guessed: no condition of this name; numbered past SpecCondEnum's
     End Enum
     ''' <summary>Used in SolveMod.6.vb.</summary>
     Public Enum specialConditionPipeSolverEnum

@@ -252,9 +252,9 @@ Friend NotInheritable Class ValveComponent
     Private Sub New()
     End Sub
     Public Enum VALVELOSSTYPE
-        COEFFICIENTKV
-        COEFFICIENTCV
-        COEFFICIENTK
+        COEFFICIENTKV = 7 ' valve LossType 0 Cv, 1 K, 7 Kv (losstypeEnum); the Kv case converts with Kv_To_Cv (SOLVMOD2.19.vb:149, 204-206)
+        COEFFICIENTCV = 0
+        COEFFICIENTK = 1
     End Enum
     Public Enum ReliefValveValveType
         POP_TYPE
@@ -324,12 +324,14 @@ Friend NotInheritable Class ASME97SteamAndWater
     Private Sub New()
     End Sub
     Public Enum SteamAndWaterPropertiesEnum
-        Density
-        Cp
-        Gamma
-        SonicVelocity
-        Viscosity
-        ThermalConductivity
+        ' The steam tables' property codes (GetASME97PropertyResults, ASME97Steam_Mod.vb:395-465): 4 density,
+        ' 14 Cp, 17 Cp/Cv, 16 speed of sound, 13 viscosity, 12 thermal conductivity.
+        Density = 4
+        Cp = 14
+        Gamma = 17
+        SonicVelocity = 16
+        Viscosity = 13
+        ThermalConductivity = 12
     End Enum
 End Class
 
@@ -338,8 +340,8 @@ Friend NotInheritable Class ConstantsRevMod
     Private Sub New()
     End Sub
     Public Enum pipelegnumEnum
-        pipelegupstream
-        pipelegdown
+        pipelegupstream = 1 ' a junction's pipe slots PipeIndex(1), PipeIndex(2) (SolveMod.86.vb:177-181)
+        pipelegdown = 2
     End Enum
 End Class
 

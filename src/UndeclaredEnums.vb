@@ -18,143 +18,147 @@ End Enum
 
 ''' <summary>Used in Pump.10.vb, SOLVMOD2.2.vb.</summary>
 Public Enum PumpParams
-    ppPumpType
-    ppPumpConfig
-    ppfluidtype
-    ppDesignFlowHead
-    ppSpeed
-    ppControlIfExceeded
-    ppViscosityCorrection
-    ppThermalPercentage
-    ppSealDrag
-    ppshaftsize
-    ppMaxImpellerDia
-    ppRefDensityType
-    ppOptimizeFlag
-    ppUnitCostsName
-    ppNumConstraints
-    ppFlowRate
-    ppEqnCurveFit
-    ppNPSHEqnCurveFit
-    ppEffEqnCurveFit
-    ppNPSHAffinityExponent
-    ppRunoutFlow
-    pppercentthermal
-    ppPumpRatedConditions
-    ppPumpFourQuadRatedCondition
-    ppNPSHRefElevation
-    ppNominalEfficiency
-    ppNominalNPSH
-    ppHammer
-    ppHammerOutputType
-    ppHammerOutputStation
-    ppHammerOutputTime
-    ppHammerImpulseStart
-    ppHammerImpulseFinish
-    ppHammerStartHead
-    ppHammerStartFlow
-    ppHammerAllowShutoffHead
-    ppHammerImpulseType
-    ppHammerSSMatching
-    ppHammerUseStartupPlanner
-    ppRegimeTypes
-    ppNumPumps
-    ppImpellerRatio
-    ppHasVariableSpeedControl
-    ppHasSpeedUpUnderRetardation
-    ppPercentDependentValues
-    ppTransientSpecialCondition
-    ppRepeatTransient
-    ppAbsoluteTime
-    ppEventParameter
-    ppShutdownEventParameter
-    ppIntegralCheckValve
-    ppStagnationStatic
-    ppControlValue
-    ppControlPressureStagnation
-    ppslurrypumpderatemethod
-    ppslurrypumpEfficiencyDerateMethod
-    ppPumpSubmerged
-    ppPumpStaticLift
-    ppDP
-    ppPumpSpeedUnits
-    ppPumpSpeedSource
-    ppInertia
-    ppRatedSpeed
-    ppFourQuadModel
-    ppFourQuadDataType
-    ppBackwardRotation
-    ppUserPumpCH
-    ppUserPumpCQ
-    ppUserPumpCE
-    ppUseSteadyState
-    ppRatedHeadRise
-    ppNPSHaRequired
-    ppRatedPressureRise
-    ppFourQuadNumPoints
-    ppPumpEffUserSpecValue
-    ppPumpOptimalNPSHaUserSpecValue
-    ppPumpOptimalEfficiencyUserSpecValue
-    ppPORSource
-    ppSuppressPORCheck
-    ppPORLower
-    ppPORUpper
-    ppAORSource
-    ppAORFlow
-    ppSuppressAORCheck
-    ppAORLowerFlowFullSpeed
-    ppAORLowerFlowMinSpeed
-    ppAORHigherFlowFullSpeed
-    ppAORHigherFlowMinSpeed
-    pppercentspeed
-    ppUsePresetSpeedOnly
-    ppSpeedPresetRatio
-    ppUseMinMaxSpeeds
-    ppMaxPumpSpeedRatio
-    ppMinPercentSpeed
-    ppPipingGroup
-    ppPumpCategory
-    ppJunctionNosForLineSizeCalcsUpstream
-    ppPDAccHeadFlag
-    ppPDAccHeadPumpType
-    ppPDAccHeadFluidType
-    ppPDAccHeadC
-    ppPDAccHeadK
-    ppPDAccHeadSpeedRPM
-    ppUseSteadyStateSoftware
-    ppTransientModel
-    ppTransientSpeedUnits
-    ppDPCalib
-    ppFQCalib
-    ppGenericCalib
-    ppHOPSCalib
-    ppHZVCalib
-    ppDeviationCalib
-    ppPD_FlowrateType
-    ppRefInletConditionsType
-    ppRefInletPressure
-    ppRefInletTemperature
-    ppPDMinNumberOfTimeStepsPerCrankAngleCycle
-    ppPDAutoMixCompressibleMedia
-    ppPDTreatNonLinearChokeFlowAsPipe
-    ppPDAutomaticSuctionHead
-    ppPDAutoInletAirChamber
-    ppPDAutoOutletAirChamber
-    ppPDize
-    ppPD_IsDischargeValveLimiting
-    ppPD_NonSimultaneousValveOperationEnabled
-    ppPDSuctionHead
-    ppPDCrankShaftInitialOffsetAngle
-    ppSuctionValve_IsOpeningScheduled
-    ppSuctionValve_OpeningAngle
-    ppSuctionValve_ClosingAngle
-    ppDischargeValve_IsOpeningScheduled
-    ppDischargeValve_OpeningAngle
-    ppDischargeValve_ClosingAngle
-    ppPD_CylindersAreDoubleActing
-    pump_FlowBoost
-    pump_AdditionalFlowBoostControl
-    pump_PqData
+    ' The pump's model-data codes (jctpumplistItems, Pump.24.vb; the list Pump.13.vb passes), as the Model Data
+    ' grid's fill (Pump.10.vb) takes them in that order: 102 type ... 129 nominal NPSH, 140 number of pumps ...
+    ' 172, 173 POR source, 176 AOR limits, 182 minimum speed ... 190 PD flow rate type, 197 reference inlet
+    ' conditions, 208 PD cylinders; names with no code of their own are Guessed, numbered past 209.
+    ppPumpType = 102
+    ppPumpConfig = 103
+    ppfluidtype = 104
+    ppDesignFlowHead = 105
+    ppSpeed = 106
+    ppControlIfExceeded = 107
+    ppViscosityCorrection = 108
+    ppThermalPercentage = 110
+    ppSealDrag = 111
+    ppshaftsize = 112
+    ppMaxImpellerDia = 113
+    ppRefDensityType = 114
+    ppOptimizeFlag = 115
+    ppUnitCostsName = 116
+    ppNumConstraints = 117
+    ppFlowRate = 118
+    ppEqnCurveFit = 119
+    ppNPSHEqnCurveFit = 120
+    ppEffEqnCurveFit = 121
+    ppNPSHAffinityExponent = 122
+    ppRunoutFlow = 123
+    pppercentthermal = 124
+    ppPumpRatedConditions = 125
+    ppPumpFourQuadRatedCondition = 126
+    ppNPSHRefElevation = 127
+    ppNominalEfficiency = 128
+    ppNominalNPSH = 129
+    ppHammer = 130
+    ppHammerOutputType = 131
+    ppHammerOutputStation = 132
+    ppHammerOutputTime = 133
+    ppHammerImpulseStart = 134
+    ppHammerImpulseFinish = 135
+    ppHammerStartHead = 136
+    ppHammerStartFlow = 137
+    ppHammerAllowShutoffHead = 138
+    ppHammerImpulseType = 230 ' Guessed
+    ppHammerSSMatching = 231 ' Guessed
+    ppHammerUseStartupPlanner = 232 ' Guessed
+    ppRegimeTypes = 233 ' Guessed
+    ppNumPumps = 140
+    ppImpellerRatio = 141
+    ppHasVariableSpeedControl = 142
+    ppHasSpeedUpUnderRetardation = 143
+    ppPercentDependentValues = 144
+    ppTransientSpecialCondition = 145
+    ppRepeatTransient = 146
+    ppAbsoluteTime = 147
+    ppEventParameter = 148
+    ppShutdownEventParameter = 149
+    ppIntegralCheckValve = 150
+    ppStagnationStatic = 151
+    ppControlValue = 152
+    ppControlPressureStagnation = 153
+    ppslurrypumpderatemethod = 154
+    ppslurrypumpEfficiencyDerateMethod = 155
+    ppPumpSubmerged = 156
+    ppPumpStaticLift = 157
+    ppDP = 158
+    ppPumpSpeedUnits = 159
+    ppPumpSpeedSource = 160
+    ppInertia = 161
+    ppRatedSpeed = 162
+    ppFourQuadModel = 163
+    ppFourQuadDataType = 164
+    ppBackwardRotation = 165
+    ppUserPumpCH = 166
+    ppUserPumpCQ = 167
+    ppUserPumpCE = 168
+    ppUseSteadyState = 169
+    ppRatedHeadRise = 170
+    ppNPSHaRequired = 171
+    ppRatedPressureRise = 172
+    ppFourQuadNumPoints = 234 ' Guessed
+    ppPumpEffUserSpecValue = 235 ' Guessed
+    ppPumpOptimalNPSHaUserSpecValue = 236 ' Guessed
+    ppPumpOptimalEfficiencyUserSpecValue = 237 ' Guessed
+    ppPORSource = 173
+    ppSuppressPORCheck = 238 ' Guessed
+    ppPORLower = 175
+    ppPORUpper = 174
+    ppAORSource = 239 ' Guessed
+    ppAORFlow = 176
+    ppSuppressAORCheck = 240 ' Guessed
+    ppAORLowerFlowFullSpeed = 177
+    ppAORLowerFlowMinSpeed = 178
+    ppAORHigherFlowFullSpeed = 179
+    ppAORHigherFlowMinSpeed = 180
+    pppercentspeed = 241 ' Guessed
+    ppUsePresetSpeedOnly = 242 ' Guessed
+    ppSpeedPresetRatio = 243 ' Guessed
+    ppUseMinMaxSpeeds = 244 ' Guessed
+    ppMaxPumpSpeedRatio = 245 ' Guessed
+    ppMinPercentSpeed = 182
+    ppPipingGroup = 183
+    ppPumpCategory = 184
+    ppJunctionNosForLineSizeCalcsUpstream = 185
+    ppPDAccHeadFlag = 186
+    ppPDAccHeadPumpType = 246 ' Guessed
+    ppPDAccHeadFluidType = 247 ' Guessed
+    ppPDAccHeadC = 248 ' Guessed
+    ppPDAccHeadK = 249 ' Guessed
+    ppPDAccHeadSpeedRPM = 250 ' Guessed
+    ppUseSteadyStateSoftware = 188
+    ppTransientModel = 189
+    ppTransientSpeedUnits = 251 ' Guessed
+    ppDPCalib = 252 ' Guessed
+    ppFQCalib = 253 ' Guessed
+    ppGenericCalib = 254 ' Guessed
+    ppHOPSCalib = 255 ' Guessed
+    ppHZVCalib = 256 ' Guessed
+    ppDeviationCalib = 257 ' Guessed
+    ppPD_FlowrateType = 190
+    ppRefInletConditionsType = 197
+    ppRefInletPressure = 258 ' Guessed
+    ppRefInletTemperature = 259 ' Guessed
+    ppPDMinNumberOfTimeStepsPerCrankAngleCycle = 260 ' Guessed
+    ppPDAutoMixCompressibleMedia = 261 ' Guessed
+    ppPDTreatNonLinearChokeFlowAsPipe = 262 ' Guessed
+    ppPDAutomaticSuctionHead = 263 ' Guessed
+    ppPDAutoInletAirChamber = 264 ' Guessed
+    ppPDAutoOutletAirChamber = 265 ' Guessed
+    ppPDize = 266 ' Guessed
+    ppPD_IsDischargeValveLimiting = 267 ' Guessed
+    ppPD_NonSimultaneousValveOperationEnabled = 268 ' Guessed
+    ppPDSuctionHead = 269 ' Guessed
+    ppPDCrankShaftInitialOffsetAngle = 270 ' Guessed
+    ppSuctionValve_IsOpeningScheduled = 271 ' Guessed
+    ppSuctionValve_OpeningAngle = 272 ' Guessed
+    ppSuctionValve_ClosingAngle = 273 ' Guessed
+    ppDischargeValve_IsOpeningScheduled = 274 ' Guessed
+    ppDischargeValve_OpeningAngle = 275 ' Guessed
+    ppDischargeValve_ClosingAngle = 276 ' Guessed
+    ppPD_CylindersAreDoubleActing = 208
+    pump_FlowBoost = 134 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
+    pump_AdditionalFlowBoostControl = 135 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
+    pump_PqData = 136 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
@@ -494,16 +498,18 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
 Public Enum enumJunctionType
-    JctType_Tank = 101
-    JctType_FlowKnown = 102
-    JctType_PresKnown = 103
-    JctType_Branch = 104
-    JctType_Split_Counterflow = 105
-    JctType_ControlValve = 106
-    JctType_Valve_Crane = 107
-    JctType_Valve_Generic = 108
-    JctType_PRV = 109
-    JctType_PressureSafetyValve = 110
+    ' Compared with JctType (SOLVMOD2.26.vb:72-80, 131-165): JunctionTypeEnum's numbers, each case reading
+    ' its junction's own data (.JTank, .JFlowKnown, .JPresKnown, .JBranch; ReliefValveType for the relief valve).
+    JctType_Tank = 2
+    JctType_FlowKnown = 3
+    JctType_PresKnown = 4
+    JctType_Branch = 1
+    JctType_Split_Counterflow = 105 ' Guessed: no junction type of this name
+    JctType_ControlValve = 9
+    JctType_Valve_Crane = 8
+    JctType_Valve_Generic = 8
+    JctType_PRV = 109 ' Guessed: no junction type of this name
+    JctType_PressureSafetyValve = 21
 End Enum
 
 ''' <summary>Used in Optimization_Mod.8.vb.</summary>
@@ -751,64 +757,66 @@ End Enum
 
 ''' <summary>Used in Pump.12.vb.</summary>
 Public Enum PumpParamNumber
-    FanCompType
-    PumpPDCompCategory
-    PumpPDCompBleed
-    PumpPDCompAccelType
-    PumpPDFlowRate
-    PumpPDFlowRateType
-    PumpPDCompType
-    PumpPDAmbientType
-    FanPumpCoolingAir
-    FanPumpCoolingAirSRho
-    FanPumpElecMotorEx
-    PumpAddedHeadCurveConstantA
-    PumpEffHeadPowerCurveConstantA
-    PumpAddedPressType
-    PumpPDTapperQ
-    PumpQNSpeedPump
-    PumpSpeedConstant
-    PumpSpeedControlledWhen
-    PumpHeatAdded
-    PumpViscosityCorrection
-    PumpPDProcess
-    PumpPDShaftSize
-    PumpPDImpD
-    FanPumpSealDrag
-    PumpNPSHRefElev
-    PumpNumberOfPumps
-    PumpPDImpDRatio
-    PumpSizingLevel
-    PumpProductName
-    PumpDesignReqs
-    PumpFirstTransExist
-    PumpSecondTransExist
-    PumpFirstEvent
-    PumpSecondEvent
-    PumpAbsTransEvent
-    PumpTransSpecConditions
-    PumpRepeatTrans
-    PumpDelayTrans
-    PumpNomEff
-    PumpNomNPSH
-    PumpVariableSpeedCheckValve
-    PumpSubPressureType
-    PumpBackwardsRotation
-    PumpTransientType
-    PumpRotatingInertiaVar
-    PumpRatedSpeedVar
-    PumpPerfCurveInSim
-    PumpFourQDatSource
-    PumpFourQDimRefPoint
-    PumpSSLMethODs
-    SSLUserCH
-    SSLUserCQ
-    SSLUserCE
-    SSLEfficiencyDerating
-    PumpDynamicViscosityMinimumSpeed
-    PumpDynamicViscosityCommonPipingGroupName
-    PumpDynamicViscosityRatedCapacity
-    PumpDynamicViscosityAllowableOpRange
+    ' The pump's model-data codes (jctpumplistItems, Pump.24.vb), each by the column header its case writes
+    ' (Pump.12.vb) and the list's own name for the code (Pump.13.vb: 102 Comp./Fan Type, 184 Pump Category, ...).
+    FanCompType = 102
+    PumpPDCompCategory = 184
+    PumpPDCompBleed = 185
+    PumpPDCompAccelType = 186
+    PumpPDFlowRate = 105
+    PumpPDFlowRateType = 190
+    PumpPDCompType = 208
+    PumpPDAmbientType = 103
+    FanPumpCoolingAir = 118
+    FanPumpCoolingAirSRho = 114
+    FanPumpElecMotorEx = 197
+    PumpAddedHeadCurveConstantA = 119
+    PumpEffHeadPowerCurveConstantA = 121
+    PumpAddedPressType = 151
+    PumpPDTapperQ = 123
+    PumpQNSpeedPump = 106
+    PumpSpeedConstant = 152
+    PumpSpeedControlledWhen = 107
+    PumpHeatAdded = 110
+    PumpViscosityCorrection = 108
+    PumpPDProcess = 124
+    PumpPDShaftSize = 112
+    PumpPDImpD = 113
+    FanPumpSealDrag = 111
+    PumpNPSHRefElev = 127
+    PumpNumberOfPumps = 140
+    PumpPDImpDRatio = 141
+    PumpSizingLevel = 115
+    PumpProductName = 116
+    PumpDesignReqs = 117
+    PumpFirstTransExist = 142
+    PumpSecondTransExist = 143
+    PumpFirstEvent = 148
+    PumpSecondEvent = 149
+    PumpAbsTransEvent = 144
+    PumpTransSpecConditions = 145
+    PumpRepeatTrans = 146
+    PumpDelayTrans = 147
+    PumpNomEff = 128
+    PumpNomNPSH = 129
+    PumpVariableSpeedCheckValve = 150
+    PumpSubPressureType = 156
+    PumpBackwardsRotation = 165
+    PumpTransientType = 189
+    PumpRotatingInertiaVar = 161
+    PumpRatedSpeedVar = 162
+    PumpPerfCurveInSim = 188
+    PumpFourQDatSource = 164
+    PumpFourQDimRefPoint = 169
+    PumpSSLMethODs = 154
+    SSLUserCH = 166
+    SSLUserCQ = 167
+    SSLUserCE = 168
+    SSLEfficiencyDerating = 155
+    PumpDynamicViscosityMinimumSpeed = 182
+    PumpDynamicViscosityCommonPipingGroupName = 183
+    PumpDynamicViscosityRatedCapacity = 173
+    PumpDynamicViscosityAllowableOpRange = 176
 End Enum
 
 ''' <summary>Used in Pipe_Cls.6.vb.</summary>
@@ -971,8 +979,8 @@ End Enum
 
 ''' <summary>Used in SolveMod.11.vb.</summary>
 Public Enum FunctionalLocationEnum
-    GlobeLoss_K
-    ManufData_Kv
+    GlobeLoss_K = 1 ' valve LossType: 0 Cv, 1 K, 7 Kv (losstypeEnum; SolveMod.86.vb:176-199)
+    ManufData_Kv = 7
 End Enum
 
 ''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
@@ -1137,34 +1145,38 @@ End Enum
 
 ''' <summary>Used in SolveMod.11.vb.</summary>
 Public Enum PFDBasicCompVar
-    outValveSumDin_MassFlow
-    outValveSumDP
-    outValveSumDin_PressureIn
-    outValveSumPress_In
-    outJctPress_In
-    outJctPress_Out
-    outValveSumCV
-    outValveSumK
-    outValveSumOpenPct
-    outValveSumArea
-    outValveSumRefArea
-    outValveSumDia
-    outValveSumVolFlowCum
-    outValveSumMassFlowCum
-    outValveSumDP_Pipes
-    outValveSumFlowThruJct
-    outValveSumFPstar
-    outValveSumRev_Vel
-    outValveSumCVRaw
-    outValveSumKc
-    outValveSumKcRaw
-    outValveSumXt
-    outValveSumLcv
-    outValveSumY
-    outValveSumXChoked
-    outValveSumXt_DP
-    outValveSumXtG
-    outValveSumXtpSolv
+    ' GetValveSumOutputVars' OutType: the valve summary codes, valvesumOutputEnum's (SolveMod.62.vb:89 passes 4 for
+    ' the drop in psid), each by what its case returns (SolveMod.11.vb:97-1854): 3 mass flow, 4 drop, 6/17 inlet/outlet
+    ' pressure, 7 Cv, 8 K, 9 % open, 10 area, 13/14 orifice area/diameter, 15/16 cumulative volume/mass, 18 static
+    ' drop, 19 FP, 20 FR, 21 Rev, 22 Cv estimated, 23/24 Kv (estimated), 25 xT, 27 Y, 28 FkXt, 29 x, 30 x choked, 31 xTP.
+    outValveSumDin_MassFlow = 3
+    outValveSumDP = 4
+    outValveSumDin_PressureIn = 6
+    outValveSumPress_In = 17
+    outJctPress_In = 1 ' junction output codes passed to GetJctIndexOrValueFromOutFile (SolveMod.11.vb:352-354): OUT_JCT_P_IN 1, OUT_JCT_P_OUT 2
+    outJctPress_Out = 2
+    outValveSumCV = 7
+    outValveSumK = 8
+    outValveSumOpenPct = 9
+    outValveSumArea = 10
+    outValveSumRefArea = 13
+    outValveSumDia = 14
+    outValveSumVolFlowCum = 15
+    outValveSumMassFlowCum = 16
+    outValveSumDP_Pipes = 18
+    outValveSumFlowThruJct = 19
+    outValveSumFPstar = 20
+    outValveSumRev_Vel = 21
+    outValveSumCVRaw = 22
+    outValveSumKc = 23
+    outValveSumKcRaw = 24
+    outValveSumXt = 25
+    outValveSumLcv = 40 ' Guessed: no valve summary code of this name
+    outValveSumY = 27
+    outValveSumXChoked = 30
+    outValveSumXt_DP = 29
+    outValveSumXtG = 28
+    outValveSumXtpSolv = 31
 End Enum
 
 ''' <summary>Used in Valve.5.vb.</summary>
@@ -1254,38 +1266,41 @@ End Enum
 
 ''' <summary>Used in ReliefValve.7.vb.</summary>
 Public Enum ParametricDataParameters
-    JctTypeParam
-    OpeningTypeParam
-    ClosingTypeParam
-    ValveBackpressureTypeParam
-    VarLossProfileDataTypeParam
-    PopAbsolutePressureParam
-    ValveExitPressureParam
-    OverPressureParam
-    BlowdownParam
-    RemoteSensingOptionParam
-    ConstLossParam
-    LossModelParam
-    LossValueModelParam
-    CdASourceParam
-    CheckRateLimitParam
-    IJCTTypeDragCoeffParam
-    IJCTTypeValveLiquidRecoveryCoeffParam
-    IJCTInternalDiamParam
-    ReferenceDensityParam
-    IndependentVariableParam
-    CoeffOfLossParam
-    ValveBaseAreaParam
-    ValveSizingLevelParam
-    JunctionCostLibraryParam
-    CvVsXTDataGeneratedParam
-    TransOpenDataGeneratedParam
-    TransCloseDataGeneratedParam
-    TransDataAbsoluteParam
-    TransSpecialConditionParam
-    LiquidFillDrainGasVentParam
-    LiquidFillDrainGasCdAParam
-    LiquidFDGasTempParam
+    ' The relief valve's model-data codes (jctreliefvalvelistItems, ReliefValve.12.vb:3-40), each by the column
+    ' header its case writes (ReliefValve.7.vb) and the list's name for the code (ReliefValve.8.vb:53-75); the CdA
+    ' data source column takes the effective orifice area's 132.
+    JctTypeParam = 106
+    OpeningTypeParam = 123
+    ClosingTypeParam = 124
+    ValveBackpressureTypeParam = 125
+    VarLossProfileDataTypeParam = 126
+    PopAbsolutePressureParam = 107
+    ValveExitPressureParam = 108
+    OverPressureParam = 127
+    BlowdownParam = 128
+    RemoteSensingOptionParam = 130
+    ConstLossParam = 109
+    LossModelParam = 102
+    LossValueModelParam = 103
+    CdASourceParam = 132
+    CheckRateLimitParam = 131
+    IJCTTypeDragCoeffParam = 115
+    IJCTTypeValveLiquidRecoveryCoeffParam = 116
+    IJCTInternalDiamParam = 117
+    ReferenceDensityParam = 122
+    IndependentVariableParam = 104
+    CoeffOfLossParam = 105
+    ValveBaseAreaParam = 110
+    ValveSizingLevelParam = 111
+    JunctionCostLibraryParam = 114
+    CvVsXTDataGeneratedParam = 133
+    TransOpenDataGeneratedParam = 120
+    TransCloseDataGeneratedParam = 121
+    TransDataAbsoluteParam = 118
+    TransSpecialConditionParam = 119
+    LiquidFillDrainGasVentParam = 135
+    LiquidFillDrainGasCdAParam = 136
+    LiquidFDGasTempParam = 137
 End Enum
 
 ''' <summary>Used in CurveFit_Form.5.vb.</summary>
@@ -1572,8 +1587,8 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb, SolveMod.86.vb.</summary>
 Public Enum JctEnd
-    JEND
-    IEND
+    JEND = 2 ' pipe ends as JctIndexAtPipeEnd reads them (1 upstream, 2 downstream); the choked pipe's downstream end for forward flow (SOLVMOD2.26.vb:92-111)
+    IEND = 1
 End Enum
 
 ''' <summary>Used in ExcelExportManager_Form.3.vb.</summary>
@@ -1647,9 +1662,9 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
 Public Enum PipeEndType
-    Inlet
-    Outlet
-    NotAtEnd
+    Inlet = 1 ' a goal's Object1Location: 1 inlet, 2 outlet, 0 neither (GSCMgr_Form.3.vb:371-380, AS_GSCGoalsUC.2.vb:365-372)
+    Outlet = 2
+    NotAtEnd = 0
 End Enum
 
 ''' <summary>Used in Optimization_Mod.14.vb.</summary>
@@ -1912,20 +1927,23 @@ End Enum
 
 ''' <summary>Used in JunctionCommon.9.vb.</summary>
 Public Enum MDParamEnum
-    Name
-    ObjectDefinedFlag
-    Elevation
-    OutletElevation
-    DesignFactor
-    InitialPressure
-    InitialTemperature
-    ConnectedPipes
-    Source
-    Special
-    DesignAlerts
-    ShowNumber
-    ShowOnWorkspace
-    ShowInOutput
+    ' A junction's common model-data codes, as its list and value lookup take them (JunctionCommon.8.vb:441-605, 638-655:
+    ' 2 name, 9 defined, 5 elevation, 14 design factor, 6/7 initial pressure/temperature, 10 pipes, 3 library source,
+    ' 30 design alerts, 101 special condition, 4 number/name, 11 workspace, 12 output).
+    Name = 2
+    ObjectDefinedFlag = 9
+    Elevation = 5
+    OutletElevation = 90 ' Guessed: no code shows it
+    DesignFactor = 14
+    InitialPressure = 6
+    InitialTemperature = 7
+    ConnectedPipes = 10
+    Source = 3
+    Special = 101
+    DesignAlerts = 30
+    ShowNumber = 4
+    ShowOnWorkspace = 11
+    ShowInOutput = 12
 End Enum
 
 ''' <summary>Used in Pump_Form.21.vb.</summary>
@@ -2406,16 +2424,18 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.8.vb.</summary>
 Public Enum Jcteq
-    gencomp_JType
-    hexexchgr_JType
-    orifice_JType
-    reliefValve_JType
-    screen_JType
-    spray_JType
-    threeWayValve_JType
-    threeInlineCompositeWye_JType
-    valve_JType
-    venturi_JType
+    ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331): JunctionTypeEnum's numbers,
+    ' each loop reading its own junction list (JctTeeWye for the tee, ModelData_Mod.8.vb:486-487).
+    gencomp_JType = 20
+    hexexchgr_JType = 15
+    orifice_JType = 12
+    reliefValve_JType = 21
+    screen_JType = 14
+    spray_JType = 16
+    threeWayValve_JType = 27
+    threeInlineCompositeWye_JType = 7
+    valve_JType = 8
+    venturi_JType = 13
 End Enum
 
 ''' <summary>Used in Bend_Form.4.vb.</summary>
@@ -3777,11 +3797,13 @@ End Enum
 
 ''' <summary>Used in FileIO_Mod.13.vb.</summary>
 Public Enum FluidTypes
-    CPIdealGas
-    CPLEGas
-    CPSolid
-    CPFluid
-    CPRealGasMix
+    ' Fluid.FluidType: 2 Chempak, 3 Chempak mixture (Fluid_Mod.vb:510; fltLibraryCP_Fixed/_Multi); the three kinds
+    ' kept off the recent list have no fluid type of their name: Guessed, numbered past 0-7.
+    CPIdealGas = 8
+    CPLEGas = 9
+    CPSolid = 10
+    CPFluid = 2
+    CPRealGasMix = 3
 End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.5.vb, AnalysisSetup_Form.9.vb, DBCustom_Mod.4.vb and 11 more.</summary>
@@ -4305,10 +4327,12 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.7.vb.</summary>
 Public Enum JuncObj
-    CJE_AreaChange
-    CJE_Elbow
-    CJE_CheckValve
-    CJE_ControlValve
+    ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331); each loop reads its own list
+    ' (JctAreaChange, JctElbow, JctCheckValve, JctControlValve: ModelData_Mod.7.vb:330-533).
+    CJE_AreaChange = 5
+    CJE_Elbow = 6
+    CJE_CheckValve = 10
+    CJE_ControlValve = 9
 End Enum
 
 ''' <summary>
@@ -4947,9 +4971,9 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.27.vb.</summary>
 Public Enum PORAORTypeEnum
-    PORAORperff50
-    PORAORperff75
-    PORAORBoth
+    PORAORperff50 = 1 ' the graph's PORAOR flags: POR 1, AOR 2, both 3 (GraphData_Form.26.vb:214-229)
+    PORAORperff75 = 2
+    PORAORBoth = 3
 End Enum
 
 ''' <summary>Used in Output_Mod.5.vb.</summary>
@@ -5028,7 +5052,7 @@ End Enum
 
 ''' <summary>Used in Valve_Form.17.vb.</summary>
 Public Enum LossMethodType
-    LossMethodType_3K_user
+    LossMethodType_3K_user = 11 ' the valve's user 3-K, darby3KLossTypeValveEnum.darby3KLossTypeValveUser (0 is the 45-degree angle valve)
 End Enum
 
 ''' <summary>Used in Optimization_Mod.18.vb.</summary>
@@ -5532,8 +5556,8 @@ End Enum
 
 ''' <summary>Used in SolveMod.84.vb.</summary>
 Public Enum checkvalveOpenClosedEnum
-    checkvalveClosed
-    checkvalveOpen
+    checkvalveClosed = 1 ' the check valve's ValveState: 0 open, 1 closed (SolveMod.51.vb:744-746 closes 0 to 1), as CheckValveStateEnum
+    checkvalveOpen = 0
 End Enum
 
 ''' <summary>Used in Pipe_Mod.vb.</summary>

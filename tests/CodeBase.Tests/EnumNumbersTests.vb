@@ -217,6 +217,25 @@ Public Class EnumNumbersTests
         Next
     End Sub
 
+    ' A flow control valve (type 2) with no special condition keeps its mass flow set-point in
+    ' the solver set-up; a closed one (special condition 1) gets none.
+    <Test>
+    Public Sub FlowControlValveKeepsItsSetPointUnlessClosed()
+        StartBehindLicenceCheck()
+        Dim Index As Integer = BuildTwoPipeModel(JunctionTypeEnum.CONTROL_VALVE)
+        With JctObj(Index).JControlValve
+            .ValveType = 2
+            .ControlType = 1
+            .ControlUnits = "lbm/sec"
+            .ControlValue = 10
+            For Each Condition In {0, 1}
+                JctObj(Index).SpecialConditionSolver = Condition
+                .SetupInitialSolverData(analysisTypeEnum.analysisTypeSteady)
+                Assert.That(.FlowControlSolver, [Is].EqualTo(If(Condition = 0, 10.0F, 0.0F)).Within(0.001), Condition.ToString())
+            Next
+        End With
+    End Sub
+
     ' The solver's sound power level check (CheckSoundPowerLevel) reads the junction output it
     ' names (69) and posts its warning as a message type the message manager keeps.
     <Test>
@@ -254,8 +273,8 @@ Public Class EnumNumbersTests
         Assert.That(Read.Elevation, [Is].EqualTo(12.5F))
     End Sub
 
-    ' Scenario comparison and the property editor read an object's model data by the codes its
-    ' list gives (GetMDParamDictionary): a pump's 102 type and 154 slurry derating method
+    ' Scenario comparison, the property editor and the Model Data grid read an object's model data
+    ' by the codes its list gives (GetMDParamDictionary): a pump's 102 type and 154 slurry derating method
     ' (Pump.13.vb), a new pipe's 41 and 42, shown on the workspace (5) and in the output (-1).
     <Test>
     Public Sub ModelDataCodesReadTheObjectsOwnValues()
@@ -263,6 +282,9 @@ Public Class EnumNumbersTests
         Dim Index = BuildTwoPipeModel(JunctionTypeEnum.PUMP)
         Assert.That(JctObj(Index).GetMDParameterValue(102, JunctionTypeEnum.PUMP), [Is].EqualTo("Comp./Fan Curve"))
         Assert.That(JctObj(Index).GetMDParameterValue(154, JunctionTypeEnum.PUMP), [Is].EqualTo("None - Do Not Derate"))
+        Dim Row As New Text.StringBuilder
+        JctObj(Index).JPump.FillJctTypeMDGrid(JctObj(Index), 102, Row)
+        Assert.That(Row.ToString(), [Is].EqualTo(vbTab & "Comp./Fan Curve"))
         Dim Pipe = PipeObj(PipeIndexFromTag(1))
         Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnWorkspace), [Is].EqualTo("Shown"))
         Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnOutput), [Is].EqualTo("Shown"))
