@@ -194,7 +194,7 @@ Partial Friend Class GraphData_Form
             If cmb_SystemXUnits.SelectedIndex >= 0 Then
                 FlowUnits = cmb_SystemXUnits.RENVEVIAListSelectedNameText
             Else
-                FlowUnits = ComponentData.ParameterData.PreferredUnits(VOLFLOWRATE_UNITS)
+                FlowUnits = ComponentData.ParameterData.PreferredUnits(MASSFLOWRATE_UNITS) ' parameter 29 is the mass flow through the junction
             End If
             GetJctOutputVars(Q, 29, FlowUnits, index, True, -1, False, 3, True)
             ' Narrowed to Single before formatting.
@@ -300,7 +300,7 @@ Partial Friend Class GraphData_Form
             If cmb_SystemXUnits.SelectedIndex >= 0 Then
                 FlowUnits = cmb_SystemXUnits.RENVEVIAListSelectedNameText
             Else
-                FlowUnits = ComponentData.ParameterData.PreferredUnits(VOLFLOWRATE_UNITS)
+                FlowUnits = ComponentData.ParameterData.PreferredUnits(MASSFLOWRATE_UNITS) ' as above: parameter 29 takes mass flow units
             End If
             SolveMod.GetJctOutputVars(Q, 29, FlowUnits, index, True, -1, False, 3, True)
             Dim Flow As Single = Q(index)
