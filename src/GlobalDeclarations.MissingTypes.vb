@@ -113,8 +113,11 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in DBCustom_Mod.vb.</summary>
     Public Enum dbInputDataType
-        dbAllJunctionLossCstmFitLoss
-        dbFittingLossAddCritLen
+        ' Library section numbers (DatabaseObject.dbFieldTypes, as ListDBSectionItems and GetDBSectionHeader
+        ' take them): 20 is "[ADDITIONAL LOSSES]", which AddCustomAddLoss writes and ReadAddLosses reads.
+        dbAllJunctionLossCstmFitLoss = 20
+        ' Guesses no code shows, kept (1-4).
+        dbFittingLossAddCritLen = 1
         dbFittingLossAddCritDiamWays
         dbFittingLossAddCritErgnClass
         dbFittingLossAddCustom
@@ -278,9 +281,9 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in GSCMgr_Form.3.vb.</summary>
     Public Enum gscOperatorEnum
-        gscOperationEQ
-        gscOperationGE
-        gscOperationLE
+        gscOperationEQ = 2 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342), as GSCGoalOperator
+        gscOperationGE = 1
+        gscOperationLE = 3
     End Enum
     ''' <summary>Used in SOLVMOD2.13.vb.</summary>
     Public Enum HeatRateFlowTypeEmum
@@ -408,7 +411,7 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Pipe_Cls.20.vb.</summary>
     Public Enum layerDisplayEnum
-        LayerBoth
+        LayerBoth = 5 ' a new pipe is shown: ShowOnWorkspace 5 (Pipe_Cls.11.vb:517), as a new junction (JunctionCommon.10.vb:339)
     End Enum
     ''' <summary>Used in SolveMod.85.VB.</summary>
     Public Enum LossType
@@ -681,8 +684,8 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Branch_Form.6.vb.</summary>
     Public Enum TriStateConstants
-        TriTrue
-        TriFalse
+        TriTrue = -1 ' HighlightOn is a Boolean (Valve_Form.17.vb:57): True -1, False 0
+        TriFalse = 0
     End Enum
     ''' <summary>Used in HeatExchanger.5.vb.</summary>
     Public Enum TSpecialConditionEnum

@@ -37,7 +37,7 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in Bend.vb.
     Friend Const roughnessTypeScaleOnly As Integer = 3 ' not a guess: Hazen-Williams, the roughness type whose C the fitting tables take (Valve_Cls_A.vb, Valve.10.vb)
-    Friend Const elbowlosstype3KDarbySpecify As Integer = 1
+    Friend Const elbowlosstype3KDarbySpecify As Integer = 16 ' the elbow's user 3-K (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser)
 
     ' First used in AssignedPressure.vb.
     Friend Const GSC_PRESSURE As Integer = 0
@@ -99,9 +99,10 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in Workspace_Mod.10.vb.
     Friend Const AllwaysSearchByIndex As Integer = 0
 
-    ' First used in CommonStrings.vb.
-    Friend Const EnumAddS_Action As Integer = 0
-    Friend Const EnumDeleteS_Action As Integer = 1
+    ' First used in CommonStrings.vb. ActionType: 1 add set, 2 update, 3 compare, 4 delete
+    ' (CommonStrings.vb:863); the data origin is set on delete, 4, as Bend.vb:2856 does.
+    Friend Const EnumAddS_Action As Integer = 1
+    Friend Const EnumDeleteS_Action As Integer = 4
     Friend Const EnumUpdateS_Action As Integer = 2
     Friend Const EnumCompareS_Action As Integer = 3
 
@@ -112,19 +113,29 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const poweruptoEnum As Integer = 0
 
     ' First used in DBCustom_Mod.6.vb.
-    Friend Const DBLoss As Integer = 0
+    ' DBLoss: the additional losses' library section (dbFieldTypes.dbFieldCustomFittingLoss, as
+    ' dbInputDataType.dbAllJunctionLossCstmFitLoss). DBMaster and DBLibFromModel are compared with a
+    ' source type (ReadAddLosses' read-only items) and with a category (the cost readers): DBLibFromModel
+    ' is 3 both ways, the other source type the insulation reader makes read-only (ReadInsulationNames)
+    ' and the category read encrypted (MeansCostData, as SetInternalFields reads it). DBMaster: a guess.
+    Friend Const DBLoss As Integer = 20
     Friend Const DBMaster As Integer = 1
-    Friend Const DBLibFromModel As Integer = 2
-    Friend Const DBAddLossCost As Integer = 3
-    Friend Const DBEnergyCosts As Integer = 4
+    Friend Const DBLibFromModel As Integer = 3
+    ' The cost sections each reader then finds (CostMgr: ReadAllAddLossCosts 13, ReadAllEnergyCosts 15,
+    ' ReadAllJctCosts 11; ReadPipeMaterialCosts tests its own 12 by number). DBEnergyFromModel, compared
+    ' with a library's category, is the energy cost category 5 (dbcategoryEnum.dbcategoryEnergyCost).
+    Friend Const DBAddLossCost As Integer = 13
+    Friend Const DBEnergyCosts As Integer = 15
     Friend Const DBEnergyFromModel As Integer = 5
-    Friend Const DBJctCosts As Integer = 6
+    Friend Const DBJctCosts As Integer = 11
 
-    ' First used in ControlValve.9.vb.
+    ' First used in ControlValve.9.vb. The control valve's LossType (ControlValve.2.vb:105-123):
+    ' 0 Cv and 7 Kv with a full-open xT (a Kv rate is converted to Cv, ControlValve.9.vb:603),
+    ' 1 K without one; its ValveType PRV is 0 (ControlValve_Form.9.vb:243-252).
     Friend Const lossconstK As Integer = 0
-    Friend Const pvTPRV As Integer = 1
-    Friend Const lossconstKV As Integer = 2
-    Friend Const lossconstKVF As Integer = 3
+    Friend Const pvTPRV As Integer = 0
+    Friend Const lossconstKV As Integer = 7
+    Friend Const lossconstKVF As Integer = 1
     Friend Const eventScenarioNodeInput As Integer = 4
     Friend Const operatorNoneDefined As Integer = 5
     Friend Const eventGlobalMultiCondition As Integer = 6
@@ -518,33 +529,37 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const RANGE_ZERO As Integer = 0
     Friend Const RANGE_LOW As Integer = 1
 
-    ' First used in SolveMod.86.vb.
+    ' First used in SolveMod.86.vb. The jtyp* constants are compared with JctType beside
+    ' JunctionTypeEnum's members: those naming a junction type take its number. The special
+    ' conditions are SpecCondEnum's (0 none, 1 closed, 3/4 side 1/2 closed); the curve pump's
+    ' PumpType is 0 (PumpTypeEnum.PumpTypeCurve), the compressor's 6 (design volume flow times
+    ' density, as SolveMod.46.vb:459 takes type 6).
     Friend Const specConSolverDesignVariable As Integer = 0
     Friend Const specConClosedBranch As Integer = 1
-    Friend Const jtypHGL As Integer = 2
-    Friend Const jtypEGL As Integer = 3
-    Friend Const jtypBPV As Integer = 4
-    Friend Const jtypRegen As Integer = 5
-    Friend Const jtypVenturi As Integer = 6
-    Friend Const jtypScreen As Integer = 7
-    Friend Const jtypHeatExch As Integer = 8
-    Friend Const jtypPump As Integer = 9
-    Friend Const PumpTypeCentrifugal As Integer = 10
-    Friend Const specConPumpStalled As Integer = 11
-    Friend Const PumpTypeCompressor As Integer = 12
-    Friend Const PumpTypePositiveDisp As Integer = 13
-    Friend Const jtypMOV As Integer = 14
-    Friend Const jtypXXX As Integer = 15
-    Friend Const jtypGenComp As Integer = 16
-    Friend Const jtypReliefValve As Integer = 17
-    Friend Const jtypMultiJct As Integer = 18
-    Friend Const jtypMultiPath As Integer = 19
-    Friend Const jtypRCV_FV As Integer = 20
-    Friend Const jtypCustomComp As Integer = 21
-    Friend Const jtypSurgeTank As Integer = 22
-    Friend Const jtypThreeWayValve As Integer = 23
-    Friend Const specConThreeWayValveClose1 As Integer = 24
-    Friend Const specConThreeWayValveClose2 As Integer = 25
+    Friend Const jtypHGL As Integer = 60 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypEGL As Integer = 61 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypBPV As Integer = 62 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypRegen As Integer = 63 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypVenturi As Integer = 13
+    Friend Const jtypScreen As Integer = 14
+    Friend Const jtypHeatExch As Integer = 15
+    Friend Const jtypPump As Integer = 17
+    Friend Const PumpTypeCentrifugal As Integer = 0
+    Friend Const specConPumpStalled As Integer = 11 ' Guessed: no special condition of this name
+    Friend Const PumpTypeCompressor As Integer = 6
+    Friend Const PumpTypePositiveDisp As Integer = 13 ' Guessed: no pump type of this name
+    Friend Const jtypMOV As Integer = 64 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypXXX As Integer = 65 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypGenComp As Integer = 20
+    Friend Const jtypReliefValve As Integer = 21
+    Friend Const jtypMultiJct As Integer = 66 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypMultiPath As Integer = 67 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypRCV_FV As Integer = 68 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypCustomComp As Integer = 69 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
+    Friend Const jtypSurgeTank As Integer = 24
+    Friend Const jtypThreeWayValve As Integer = 27
+    Friend Const specConThreeWayValveClose1 As Integer = 3
+    Friend Const specConThreeWayValveClose2 As Integer = 4
 
     ' First used in Pipe_Mod.vb.
     Friend Const visc_Model_Newtonian_Const As Integer = 0

@@ -266,10 +266,10 @@ Friend NotInheritable Class SolveInfoClass
     Private Sub New()
     End Sub
     Public Enum FlowToleranceType
-        RelativeFlowOnly
-        AbsoluteFlowOnly
-        Either
-        Both
+        RelativeFlowOnly = 1 ' FlowType: 0 absolute, 1 relative, 2 either, 3 both (AS_ToleranceUC.vb:552-559)
+        AbsoluteFlowOnly = 0
+        Either = 2
+        Both = 3
     End Enum
     Public Enum RelaxationTypeEnum
         AutomaticRelaxation
@@ -603,7 +603,7 @@ Friend NotInheritable Class DXApplication
     Private Sub New()
     End Sub
     Public Enum UseMethod
-        USESYMBOLS
+        USESYMBOLS = -1 ' UseFlowSymbols is True (-1) by default (ComponentData.11.vb:289, UserOptions_Form.7.vb:726)
     End Enum
 End Class
 

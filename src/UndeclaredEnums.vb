@@ -159,7 +159,7 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eModelDataIDs
-    [Type]
+    [Type] = 102 ' the pump's model-data codes (Pump.24.vb jctpumplistItems; the list Pump.13.vb:20-65 passes): the cases run in that order, Type 102 (pump type) to NominalNPSH 129
     CurrentConfig
     ConfigName
     DesignFlowHead
@@ -195,7 +195,7 @@ Public Enum eModelDataIDs
     VapPMethod
     VapPUserAborB
     VapPUserC
-    NumPumps
+    NumPumps = 140 ' jctpumplistNumParallelPumps; then ImpellerSize 141 ... ShutoffFlow 149 (second event)
     ImpellerSize
     UseTransient
     FlowPressureActivationList
@@ -205,19 +205,19 @@ Public Enum eModelDataIDs
     AbsoluteTime
     ActivationFlow
     ShutoffFlow
-    CrackingPressure
-    ClosingPressure
-    PctSpeedProduced
-    QResetDelay
-    IntegralCheckValve
+    CrackingPressure = 210 ' Guessed: no case body; numbered past the pump's codes
+    ClosingPressure = 211 ' Guessed: no case body; numbered past the pump's codes
+    PctSpeedProduced = 212 ' Guessed: no case body; numbered past the pump's codes
+    QResetDelay = 213 ' Guessed: no case body; numbered past the pump's codes
+    IntegralCheckValve = 150 ' jctpumplistCheckValve; UserPropEditorPressureTypeName 151 (StagStaticRise, "Added Pressure Type")
     UserPropEditorPressureTypeName
-    ControlPressureStagnation
-    ControlIDText
+    ControlPressureStagnation = 214 ' Guessed: no case body; numbered past the pump's codes
+    ControlIDText = 152 ' jctpumpListControlSetting ("Control Discharge"); SlurryDerateType 154, SlurryEffDeratingType 155 ("Slurry Derating Method", "Efficiency Derating")
     ControlUserFunc
     SlurryDerateType
     SlurryEffDeratingType
-    SlurryEffDeratingOtherValue
-    SubmergedPump
+    SlurryEffDeratingOtherValue = 215 ' Guessed: no case body; numbered past the pump's codes
+    SubmergedPump = 156 ' jctpumplistSubmergedPump; Inertia 161, RatedSpeed 162, TransientModel 163, FourQuadResolution 164, BackwardsRotationAllowed 165
     UsePresetOperatingData
     DesignEfficiency
     DesignEfficiencyUserValue
@@ -227,56 +227,56 @@ Public Enum eModelDataIDs
     TransientModel
     FourQuadResolution
     BackwardsRotationAllowed
-    WaterPumpEquationType
-    NPSHWaterEquationType
-    FourQuadPartLoadHead
-    FourQuadPartLoadFlow
-    FourQuadPartLoadPwr
-    UserPumpCH
+    WaterPumpEquationType = 216 ' Guessed: no case body; numbered past the pump's codes
+    NPSHWaterEquationType = 217 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadHead = 218 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadFlow = 219 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadPartLoadPwr = 220 ' Guessed: no case body; numbered past the pump's codes
+    UserPumpCH = 166 ' jctpumplistUserPumpCH; CQ 167, CE 168, FourQuadRatedConditions 169
     UserPumpCQ
     UserPumpCE
     FourQuadRatedConditions
-    CalcNPSHA
-    NeedToCalcNPSHNui
-    QMinPOR
-    QMaxPOR
-    PORCurveFitUserSourceType
+    CalcNPSHA = 221 ' Guessed: no case body; numbered past the pump's codes
+    NeedToCalcNPSHNui = 222 ' Guessed: no case body; numbered past the pump's codes
+    QMinPOR = 223 ' Guessed: no case body; numbered past the pump's codes
+    QMaxPOR = 224 ' Guessed: no case body; numbered past the pump's codes
+    PORCurveFitUserSourceType = 173 ' jctpumplistPORSource ("POR Settings")
     PORUserPORCorrectionLow
     PORUserPORCorrectionHigh
-    AORFlowLowData
-    AORLowFlowLimitData
-    AORFlowHighData
+    AORFlowLowData = 225 ' Guessed: no case body; numbered past the pump's codes
+    AORLowFlowLimitData = 226 ' Guessed: no case body; numbered past the pump's codes
+    AORFlowHighData = 176 ' jctpumplistAORSource ("AOR Settings": every AOR limit)
     AORUserSpeedCurveLow
     AORUserSpeedCurveHigh
     NPSHData
     PumpXYCurvePor
-    MinPumpSpeed
-    PumpMM_Available
-    PipingGroup
-    PipingGroupOrientation
-    PumpCategory
+    MinPumpSpeed = 182
+    PumpMM_Available = 227 ' Guessed: no case body; numbered past the pump's codes
+    PipingGroup = 183
+    PipingGroupOrientation = 228 ' Guessed: no case body; numbered past the pump's codes
+    PumpCategory = 184 ' then UpstreamJctForTakeoffflow 185 (PumpBleedLinking), PDAccHead 186
     UpstreamJctForTakeoffflow
     PDAccHead
-    PD_FlowrateType
-    PD_UserDefinedFlowRate
-    PD_ExhaustProcessFluid
-    PD_ExhaustVaporPressure
-    PD_BypassReliefValveSetPressure
-    TransientModelNoYes
+    PD_FlowrateType = 229 ' Guessed: no case body; numbered past the pump's codes
+    PD_UserDefinedFlowRate = 230 ' Guessed: no case body; numbered past the pump's codes
+    PD_ExhaustProcessFluid = 231 ' Guessed: no case body; numbered past the pump's codes
+    PD_ExhaustVaporPressure = 232 ' Guessed: no case body; numbered past the pump's codes
+    PD_BypassReliefValveSetPressure = 233 ' Guessed: no case body; numbered past the pump's codes
+    TransientModelNoYes = 188 ' jctpumplistPerformanceCurveUsed; TransientTypeText 189 (TransientType)
     TransientTypeText
-    NetPositiveSuctionHead
-    NetPositiveSuctionHeadAtUserQPercent
-    FourQuadEndFullFlowOrHead
-    CalculatedUserPumpNPSHr
-    FlowrateText
-    Bore
-    Stroke
-    RodLength
-    Heads
-    PD_ClearanceVolumePercent
-    PD_CrankEndClearanceVolumePercent
-    RPM
-    PDDeliveredHead
+    NetPositiveSuctionHead = 234 ' Guessed: no case body; numbered past the pump's codes
+    NetPositiveSuctionHeadAtUserQPercent = 235 ' Guessed: no case body; numbered past the pump's codes
+    FourQuadEndFullFlowOrHead = 236 ' Guessed: no case body; numbered past the pump's codes
+    CalculatedUserPumpNPSHr = 237 ' Guessed: no case body; numbered past the pump's codes
+    FlowrateText = 238 ' Guessed: no case body; numbered past the pump's codes
+    Bore = 239 ' Guessed: no case body; numbered past the pump's codes
+    Stroke = 240 ' Guessed: no case body; numbered past the pump's codes
+    RodLength = 241 ' Guessed: no case body; numbered past the pump's codes
+    Heads = 242 ' Guessed: no case body; numbered past the pump's codes
+    PD_ClearanceVolumePercent = 243 ' Guessed: no case body; numbered past the pump's codes
+    PD_CrankEndClearanceVolumePercent = 244 ' Guessed: no case body; numbered past the pump's codes
+    RPM = 190 ' jctpumplistPDFlowRateType
+    PDDeliveredHead = 197 ' jctpumplistRefInletConditions ("Reference Inlet Conditions")
     PD_CylinderDesignMaxSpeed
     PD_CylinderDesignMaxHead
     PD_CylinderDesignMaxSpeedRatio
@@ -284,7 +284,7 @@ Public Enum eModelDataIDs
     PD_BypassPipeSizeUnits
     PD_BypassPipeLength
     PD_BypassPipeLengthUnits
-    TransientPumpSystemProperties
+    TransientPumpSystemProperties = 208 ' jctpumplistPDRecipCompressorSettings
 End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
@@ -1356,6 +1356,8 @@ End Enum
 
 ''' <summary>Used in OptionsUnitItems_UC.vb, Pipe_Cls.25.vb.</summary>
 Public Enum eUnitFamily
+    ' No family the code shows: the 45 families (0-44, SetUpUnitArray) hold no custom one and custom
+    ' units join any family (EditCustomUnit). A guess, past the families.
     Custom = 100
     Length = 0
     Diameter = 10
@@ -1387,29 +1389,31 @@ End Enum
 
 ''' <summary>Used in SolveMod.45.vb.</summary>
 Public Enum SolutionDataClass
-    FLOW_ABS_CHANGE
-    FLOW_REL_CHANGE
-    FLOW_ABS_OR_REL_CHANGE
-    FLOW_ABS_AND_REL_CHANGE
-    PRESS_ABS_CHANGE
-    PRESS_REL_CHANGE
-    PRESS_ABS_OR_REL_CHANGE
-    PRESS_ABS_AND_REL_CHANGE
-    TE_ABS_CHANGE
-    TE_REL_CHANGE
-    TE_ABS_OR_REL_CHANGE
-    TE_ABS_AND_REL_CHANGE
-    CONC_ABS_CHANGE
-    CONC_REL_CHANGE
-    CONC_ABS_OR_REL_CHANGE
-    CONC_ABS_AND_REL_CHANGE
-    RELAXATION_AUTOMATIC
-    METHOD_MACH_INCREMENT_MARCH
-    METHOD_LENGTH_INCREMENT_MARCH
-    METHOD_MACH_WITH_LENGTH_LIMIT
-    METHOD_LENGTH_WITH_MACH_LIMIT
-    METHOD_LUMPED_ADIABATIC
-    METHOD_LUMPED_ISOTHERMAL
+    ' Tolerance types 0 absolute, 1 relative, 2 either, 3 both (AS_ToleranceUC.vb:498-580); relaxation 0
+    ' automatic, 1 fixed (AS_IterationsUC.vb:517-519); methods the stored 2-7 (SolutionMethodEnum's comment).
+    FLOW_ABS_CHANGE = 0
+    FLOW_REL_CHANGE = 1
+    FLOW_ABS_OR_REL_CHANGE = 2
+    FLOW_ABS_AND_REL_CHANGE = 3
+    PRESS_ABS_CHANGE = 0
+    PRESS_REL_CHANGE = 1
+    PRESS_ABS_OR_REL_CHANGE = 2
+    PRESS_ABS_AND_REL_CHANGE = 3
+    TE_ABS_CHANGE = 0
+    TE_REL_CHANGE = 1
+    TE_ABS_OR_REL_CHANGE = 2
+    TE_ABS_AND_REL_CHANGE = 3
+    CONC_ABS_CHANGE = 0
+    CONC_REL_CHANGE = 1
+    CONC_ABS_OR_REL_CHANGE = 2
+    CONC_ABS_AND_REL_CHANGE = 3
+    RELAXATION_AUTOMATIC = 0
+    METHOD_MACH_INCREMENT_MARCH = 2
+    METHOD_LENGTH_INCREMENT_MARCH = 3
+    METHOD_MACH_WITH_LENGTH_LIMIT = 4
+    METHOD_LENGTH_WITH_MACH_LIMIT = 5
+    METHOD_LUMPED_ADIABATIC = 6
+    METHOD_LUMPED_ISOTHERMAL = 7
 End Enum
 
 ''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
@@ -1671,10 +1675,10 @@ End Enum
 
 ''' <summary>Used in CostItem.vb.</summary>
 Public Enum optobjRefersToTypeEnum
-    optTargetObjCost
-    optTargetPipeMaterial
-    optTargetArc
-    optTargetCustomKBase
+    optTargetObjCost = 0 ' Guessed
+    optTargetPipeMaterial = 2 ' a pipe material's cost item, its reference in the name (CostItem.vb:769-786)
+    optTargetArc = 9 ' Guessed: no code shows it; off 2, the pipe material
+    optTargetCustomKBase = 3 ' Guessed
 End Enum
 
 ''' <summary>Used in AssignedFlow.vb, RENVEVIAGraphFunctions.3.vb, SOLVMOD2.vb.</summary>
@@ -1820,18 +1824,21 @@ End Enum
 
 ''' <summary>Used in Junction_Mod.8.vb.</summary>
 Public Enum BaseAreaSelectEnum
-    baseAreaUpPipe
-    baseAreaDownPipeReduced
-    baseAreaUpPipeReduced
-    baseAreaDownPipe
-    baseAreaUserArea
-    baseAreaUserDiam
+    ' The junction's base area type, BaseAreaTypeEnum's (first commit): 0 upstream, 1 downstream,
+    ' 2 user area, 3 user diameter, 4 upstream reduced, 5 downstream reduced (the last, as
+    ' LoadUserBaseAreaTypes' loop, Junction_Mod.8.vb:94, needs).
+    baseAreaUpPipe = 0
+    baseAreaDownPipeReduced = 5
+    baseAreaUpPipeReduced = 4
+    baseAreaDownPipe = 1
+    baseAreaUserArea = 2
+    baseAreaUserDiam = 3
 End Enum
 
 ''' <summary>Used in AreaChange.vb.</summary>
 Public Enum iTransitionOption
-    transContraction
-    transExpansion
+    transContraction = 2 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.4.vb:21-24), as ExpandContractTypeEnum
+    transExpansion = 1
 End Enum
 
 ''' <summary>Used in Pipe_Form.15.vb.</summary>
@@ -1852,8 +1859,8 @@ End Enum
 
 ''' <summary>Used in Spray.9.vb.</summary>
 Public Enum ScenarioActionTypes
-    Compare
-    Save
+    Compare = 3 ' ActionType: 1 add set, 2 update, 3 compare, 4 delete (CommonStrings.vb:863); the data origin is set
+    Save = 4 ' on 4 as Bend.vb:2856 does
 End Enum
 
 ''' <summary>Used in Pipe_Form.9.vb.</summary>
@@ -1882,9 +1889,9 @@ End Enum
 
 ''' <summary>Used in ModelData_Mod.6.vb.</summary>
 Public Enum GSCGoalOperator
-    eEqual
-    eGreaterThanOrEqual
-    eLessThanOrEqual
+    eEqual = 2 ' the goal operators as the goal seek page writes them: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342)
+    eGreaterThanOrEqual = 1
+    eLessThanOrEqual = 3
 End Enum
 
 ''' <summary>Used in SolveMod.91.vb.</summary>
@@ -2253,9 +2260,9 @@ End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
 Public Enum ExpandContractTypeEnum
-    juncExpansion
-    juncContraction
-    juncXXExpandContract
+    juncExpansion = 1 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.4.vb:21-24), 0 none (custom data, AreaChange.frm.vb:74)
+    juncContraction = 2
+    juncXXExpandContract = 0
 End Enum
 
 ''' <summary>Used in SolverLegObject.vb.</summary>
@@ -2497,16 +2504,18 @@ End Enum
 
 ''' <summary>Used in SolveMod.90.vb.</summary>
 Public Enum SolutionStatusEnum
-    PipeIsBad
-    BeforeSecondJctSolved
-    SecondJctSolved
-    JctIsBad
+    PipeIsBad = 8 ' SolutionStatus 0 solved, 8 a closed leg with no pressures, set on its pipes and junction (SolveMod.63.vb:444-614; SolveMod.36.vb:444-486)
+    BeforeSecondJctSolved = 1 ' Guessed
+    SecondJctSolved = 2 ' Guessed
+    JctIsBad = 8
 End Enum
 
 ''' <summary>Used in GSCGoal.vb, SolveMod.78.vb.</summary>
 Public Enum PumpControlTypeEnum
-    ConstantFlow
-    SpeedControl
+    ' The pump's ControlType, PumpCtrlTypeEnum's 0-6 (0 none: the speed runs, 1 volume flow, 2 mass flow,
+    ' 3/4 discharge, 5/6 suction), in the order SolveMod.86.vb:362-443 (diaPumpCtrl) takes them.
+    ConstantFlow = 0
+    SpeedControl = 0
     FlowControl
     FlowControlAtReversedPumps
     DischargePressureControl
@@ -2623,22 +2632,24 @@ End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum ecPumpTypeEnum
-    givenQ
-    BestEffPt
-    UsePumpCurves
-    FixedPressureRise
-    FixedHeadRise
+    ' PumpType, PumpTypeEnum's: 0 curve, 1 volume flow, 2 mass flow (the "assigned flow" pumps, GSCGoal.vb:918-920),
+    ' 3 fixed head rise, 4 fixed pressure rise.
+    givenQ = 1
+    BestEffPt = 2
+    UsePumpCurves = 0
+    FixedPressureRise = 4
+    FixedHeadRise = 3
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eOoperatingRegionSourceType
-    eUnDefined
-    eUserSpecified
+    eUnDefined = -1 ' PORSourceType: -1 not specified, 0 user, 1-4 HI 9.6.3, 610 API 610 (Pump.10.vb:702-716; PumpConfig.vb:188)
+    eUserSpecified = 0
     eHI963_ns_lt_4500
     eHI963_4500_lt_ns_lt_7000
     eHI963_7000_lt_ns_lt_10000
     eHI963_ns_gt_10000
-    eAPI610Operating
+    eAPI610Operating = 610
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -2667,8 +2678,8 @@ End Enum
 
 ''' <summary>Used in Pump.22.vb, SOLVMOD2.26.vb.</summary>
 Public Enum StagnationEnum
-    USE_STATIC
-    USE_STAGNATION
+    USE_STATIC = 1 ' the pump's Stagnation: 0 stagnation, 1 static pressure rise (Pump.17.vb:181-185; Pump.11.vb UserPropEditorPressureTypeName)
+    USE_STAGNATION = 0
     TotalTemp
 End Enum
 
@@ -2917,9 +2928,9 @@ End Enum
 
 ''' <summary>Used in SolveMod.84.vb, Valve_Cls.vb.</summary>
 Public Enum JctSpecialConditionEnum
-    JctSpecialConditionNone
-    jctSPECOpenCheckValve
-    jctSPECnone
+    JctSpecialConditionNone = 0 ' SpecialCondition codes (SpecCondEnum): 0 none, 1 closed, 2 open
+    jctSPECOpenCheckValve = 2
+    jctSPECnone = 0
 End Enum
 
 ''' <summary>Used in SolveMod.29.vb.</summary>
@@ -2990,12 +3001,13 @@ Public Enum specialConditionEnum
     ' Guessed: no code shows these codes (the numbers they had).
     noflowAFT = 0
     DisconnectedJunction = 3
-    specialConditionNone = 7
-    specialConditionFailedClosed = 8
-    specialConditionFailedOpen = 9
     specialConditionLinestart = 10
     specialConditionFailingPressureBoundary = 11
-    specialConditionIgnoreRelief = 12
+    ' The relief valve's list (ReliefValve.12.vb:164-166): 0 none, 2 failed open, 5 ignore; 1 closed.
+    specialConditionNone = 0
+    specialConditionFailedClosed = 1
+    specialConditionFailedOpen = 2
+    specialConditionIgnoreRelief = 5
     GSA = 16
     PMP_Off = 17
     SpecialConditionXTSPRV = 18
@@ -3005,15 +3017,16 @@ End Enum
 Public Enum optimizeflagEnum
     optFixed
     optLinked
-    JctDoNotIncludeCost
-    JctJustReportCost
-    JctIncludeSizingAndCost
-    optimizeflagNone
-    optimizeflagReportOnly
-    optimizeflagOnlyCategory
-    optimizeNone
-    optimizeCostReportOnly
-    optimizeAll
+    ' A junction's cost option: 0 not included, 2 cost report only, 3 all (Orifice_Form.4.vb:53-60; optlevelEnum).
+    JctDoNotIncludeCost = 0
+    JctJustReportCost = 2
+    JctIncludeSizingAndCost = 3
+    optimizeflagNone = 0
+    optimizeflagReportOnly = 2
+    optimizeflagOnlyCategory = 3
+    optimizeNone = 0
+    optimizeCostReportOnly = 2
+    optimizeAll = 3
 End Enum
 
 ''' <summary>Used in Bookmark.vb, DBCreate_Cost_Form.7.vb, DiagramTreeNodeDetailItem.vb and 1 more.</summary>
@@ -3454,8 +3467,8 @@ Public Enum CSTMTransient
     SINGLEEVENT
     PERIODICDUALEVENT
     SEQUANTIALDUALEVENT
-    None
-    IgnoreData
+    None = 0 ' TransientSpecialCondition: 0 none, 1 ignore (AssignedPressure.vb:2050-2054); AbsoluteTime above is 0-3 (ControlValve_Form.3.vb:278-284)
+    IgnoreData = 1
 End Enum
 
 ''' <summary>Used in GraphList_Form.3.vb, MDI_Form.23.vb, Tank_Form.8.vb.</summary>
@@ -3720,11 +3733,13 @@ End Enum
 
 ''' <summary>Used in SolveMod.35.vb.</summary>
 Public Enum HTCorrelationEnum
-    DittuBoelter
-    Gnielski
-    ChurchillBern
-    ChurchillChu_Horizontal
-    ChurchillChu_Vertical
+    ' Internal convection (HTResistance(1)): pipeIntConvectionEnum, 0 Dittus-Boelter, 1 Gnielinski; external
+    ' (HTResistance(6)): pipeExtConvectionEnum, 0 forced, 1 free horizontal, 2 free vertical.
+    DittuBoelter = 0
+    Gnielski = 1
+    ChurchillBern = 0
+    ChurchillChu_Horizontal = 1
+    ChurchillChu_Vertical = 2
 End Enum
 
 ''' <summary>Used in Junction_Mod.13.vb.</summary>
@@ -3949,10 +3964,10 @@ End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>
 Public Enum eTransientSpecialConditionType
-    SCUndefined
-    SCNone
-    SCIgnoreTransient
-    SCInfinitePipe
+    SCUndefined = -1 ' TransientSpecialCondition: -1 N/A, 0 none, 1 ignore, 2 infinite pipe (AssignedPressure.vb:2050-2058)
+    SCNone = 0
+    SCIgnoreTransient = 1
+    SCInfinitePipe = 2
 End Enum
 
 ''' <summary>Used in Output_Mod.7.vb.</summary>
@@ -4089,9 +4104,9 @@ End Enum
 
 ''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
 Public Enum SpecialJunctionEnum
-    METER_CV_no_flow
-    NORMAL_JUNCTION
-    JctIsReliefOpenedByUser
+    METER_CV_no_flow = 2 ' SpecialCondition codes (SpecCondEnum): 0 none, 2 open: the graph's ignored control valve is "not controlling and in Full Open state" (RENVEVIAGraphFunctions.6.vb:146-148; ControlValve.10.vb:164), then normal again
+    NORMAL_JUNCTION = 0
+    JctIsReliefOpenedByUser = 2
 End Enum
 
 ''' <summary>Used in SOLVMOD2.28.vb.</summary>
@@ -4118,10 +4133,10 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
 Public Enum RestraintEnum
-    rztRockGrout
-    rztRockFC
-    rztRockMat
-    rztBuriedWaveCheckConcrete
+    rztRockGrout = 7 ' the three rock restraints, 7-9, that take a rock rigidity (Pipe_Cls.11.vb:883)
+    rztRockFC = 8
+    rztRockMat = 9
+    rztBuriedWaveCheckConcrete = 10 ' the buried restraint with a wave speed increase (Pipe_Cls.11.vb:896)
 End Enum
 
 ''' <summary>Used in SolveMod.78.vb.</summary>
@@ -4256,8 +4271,8 @@ End Enum
 
 ''' <summary>Used in Dialog_Mod.2.vb.</summary>
 Public Enum ModelYesNoCancelEnum
-    modelNo
-    modelYes
+    modelNo = 0 ' SaveLastScenario: -1 yes, 0 no (UserOptions_Form.3.vb:704-707)
+    modelYes = -1
 End Enum
 
 ''' <summary>Used in TransientOutputFile_Cls.vb.</summary>
@@ -4429,8 +4444,8 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.vb.</summary>
 Public Enum ColorCodeByPipeGroup
-    CodeOff
-    CodeAll
+    CodeOff = 0 ' WorkspacePipeLinkColorMode: 0 off, -1 all (Workspace_Mod.vb:520-529, PrimaryWindowTools.4.vb:59-64)
+    CodeAll = -1
 End Enum
 
 ''' <summary>Used in Solver3.vb.</summary>
@@ -4718,7 +4733,7 @@ End Enum
 
 ''' <summary>Used in Bend_Form.5.vb.</summary>
 Public Enum darby3KLossTypeEnum
-    darby3KUser_Ktot
+    darby3KUser_Ktot = 16 ' the user 3-K of a bend (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser; Bend_Form.4.vb:293)
 End Enum
 
 ''' <summary>Used in CheckValve.vb.</summary>
@@ -4737,9 +4752,9 @@ End Enum
 
 ''' <summary>Used in SolveMod.8.vb.</summary>
 Public Enum ValvesumEnum
-    valvesumCV
-    valvesumReqCapacity
-    valvesumCStar
+    valvesumCV = 7 ' GetValveSumOutputVars' codes, valvesumOutputEnum's (7 Cv; SolveMod.62.vb:89 passes 4 for the pressure drop)
+    valvesumReqCapacity = 10 ' taken as the valve's flow area (SolveMod.8.vb:65-70): valvesumArea
+    valvesumCStar = 32 ' Guessed: no valve summary code of this name; numbered past valvesumOutputEnum's
 End Enum
 
 ''' <summary>Used in Solver3.vb.</summary>
@@ -5343,8 +5358,8 @@ End Enum
 
 ''' <summary>Used in TransientOutputFile.5.vb.</summary>
 Public Enum projectFluidEnum
-    projectFluidRP
-    projectFluidCP
+    projectFluidRP = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.2.vb:290-307)
+    projectFluidCP = 6
 End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
@@ -5385,8 +5400,8 @@ End Enum
 Public Enum ObjTypes
     objtypePipe
     objtypeJct
-    Branch
-    BranchPump
+    Branch = 1 ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331): BRANCH 1, PUMP 17 (the JctPump list)
+    BranchPump = 17
 End Enum
 
 ''' <summary>Used in Valve_Cls.vb.</summary>
@@ -5636,8 +5651,8 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.15.vb.</summary>
 Public Enum ShowPipeOnWsp
-    HideBasic
-    ShowBasic
+    HideBasic = 0 ' ShowOnWorkspace: 0 not shown, 5 shown (Pipe_Cls.11.vb:514-518)
+    ShowBasic = 5
 End Enum
 
 ''' <summary>Used in Optimization_Mod.9.vb.</summary>
@@ -5664,8 +5679,8 @@ End Enum
 
 ''' <summary>Used in DBCreate_Cost_Form.13.vb.</summary>
 Public Enum RefersToTypeEnum
-    toPipeMatlSpec
-    toJunction
+    toPipeMatlSpec = 2 ' a cost group's RefersToType: 1 junction, 2 pipe material (CostMgr.vb:1170-1198)
+    toJunction = 1
 End Enum
 
 ''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
@@ -5806,7 +5821,7 @@ End Enum
 
 ''' <summary>Used in Pump.14.vb.</summary>
 Public Enum PORSourceTypes
-    Not_Defined
+    Not_Defined = -1 ' PORSourceType -1 "Not Specified" (Pump.10.vb:703-704)
 End Enum
 
 ''' <summary>Used in Output_Mod.5.vb, Pipe_Cls.21.vb.</summary>
@@ -5827,8 +5842,8 @@ End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum OpTypeEnum
-    OpMinEL
-    OpMaxGT
+    OpMinEL = 3 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342): EL is <=, GT is >=
+    OpMaxGT = 1
 End Enum
 
 ''' <summary>Used in Start_Form.vb.</summary>
@@ -5957,8 +5972,8 @@ End Enum
 
 ''' <summary>Used in TransientOutputFile.7.vb.</summary>
 Public Enum FluidDataSource
-    Library
-    Refrigerants
+    Library = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.2.vb:290-307)
+    Refrigerants = 6
 End Enum
 
 ''' <summary>Used in SOLVMOD2.29.vb.</summary>
@@ -6205,10 +6220,10 @@ End Enum
 
 ''' <summary>Used in AS_EnvironmentalProperties_GasUC.vb, Output_Mod.3.vb.</summary>
 Public Enum AccelerationSourceEnum
-    LinearAcceleration
-    RotationalAcceleration
-    accel_gravitational
-    accel_rotational
+    LinearAcceleration = 0 ' AccelerationSource: 0 gravitational, 1 rotational (AS_Fluid_GasUC.2.vb:291-294), as acceleration
+    RotationalAcceleration = 1
+    accel_gravitational = 0
+    accel_rotational = 1
 End Enum
 
 ''' <summary>Used in Tank_Form.7.vb.</summary>
@@ -6252,14 +6267,14 @@ End Enum
 
 ''' <summary>Used in Bend_Form.7.vb, HeatExchanger.11.vb, Pipe_Cls.5.vb and 1 more.</summary>
 Public Enum roughnessTypeEnum
-    rtABSOLUTE
-    rtRELATIVE
-    rtCHW
-    rtFF
-    rtFRICTIONLESS
-    rtASBESTOS
-    rtGLASS
-    rtCONSTANT_RESISTANCE
+    rtABSOLUTE = 0 ' the stored roughness codes, as Pipe_Cls.RoughnessTypeEnum (Pipe_Cls.RoughnessType.vb)
+    rtRELATIVE = 1
+    rtCHW = 3
+    rtFF = 4
+    rtFRICTIONLESS = 7
+    rtASBESTOS = 5
+    rtGLASS = 6
+    rtCONSTANT_RESISTANCE = 10
     Roughness_Table = 3 ' Hazen-Williams: the fitting tables take the pipe's C where RoughnessType is 3 (Valve_Cls_A.vb, Valve.10.vb)
     roughnessTypeADIP = 3
     UserEquivSandRough = 10
@@ -6283,7 +6298,7 @@ Public Enum pumpFlowTypeEnum
     LINEAR
     MASSFLOW
     PumpFlowTypeMass
-    Volume
+    Volume = 0 ' RunoutFlowType: ParameterData.FlowType, 0 volume (FLOWTYPE_VOL_FLOW), 1 mass (Pump_Form.6.vb:222)
 End Enum
 
 ''' <summary>Used in SolveMod.67.vb.</summary>
@@ -6317,9 +6332,9 @@ End Enum
 
 ''' <summary>Used in AS_SolutionMethodUC.4.vb, ComponentData.11.vb.</summary>
 Public Enum relaxationtypeEnum
-    relaxationtypeDefault
-    AutomaticRelax
-    FixedRelax
+    relaxationtypeDefault = 0 ' RelaxationType: 0 automatic, 1 fixed (AS_SolutionMethodUC.3.vb:243-252, AS_IterationsUC.vb:517-519)
+    AutomaticRelax = 0
+    FixedRelax = 1
 End Enum
 
 ''' <summary>Used in SOLVMOD2.12.vb, SOLVMOD2.5.vb.</summary>
@@ -7272,7 +7287,7 @@ End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
 Public Enum FluidPropertyCalcTypeEnum
-    fluidPropertyConductivity
+    fluidPropertyConductivity = 3 ' fluidPropertyTypeEnum's, as the lines beside it pass (DBManage_Fluid_Form.vb:1223, 1348)
 End Enum
 
 ''' <summary>Used in AS_Fluid_GasUC.3.vb, RefProp.vb.</summary>

@@ -197,8 +197,9 @@ Public Class EnumNumbersTests
         Next
     End Sub
 
-    ' The solver takes a valve's Cv as the user entered it and converts a Kv (Cv_From_K_Arrow),
-    ' with no estimate from the flow.
+    ' The solver set-up gives a valve with no special condition its own loss value (an open
+    ' valve, special condition 2, would take none), and the solver takes that Cv as the user
+    ' entered it and converts a Kv (Cv_From_K_Arrow), with no estimate from the flow.
     <Test>
     Public Sub SolverTakesTheValvesOwnCvOrKv()
         StartBehindLicenceCheck()
@@ -208,6 +209,8 @@ Public Class EnumNumbersTests
         For Each Code In {0, 7}
             JctObj(Index).JValve.LossType = Code
             JctObj(Index).JValve.LossValueUser = 20
+            JctObj(Index).JValve.SetupInitialSolverData(analysisTypeEnum.analysisTypeSteady)
+            Assert.That(JctObj(Index).JValve.LossValue(diaChangeEnum.diaSolver), [Is].EqualTo(20), Code.ToString())
             Dim Cv As Single = Cv_From_K_Arrow(Index, -1, Estimated)
             Assert.That(Estimated, [Is].False, Code.ToString())
             Assert.That(Cv, [Is].EqualTo(If(Code = 0, 20.0F, Kv_To_Cv(20))).Within(0.001), Code.ToString())
@@ -231,6 +234,38 @@ Public Class EnumNumbersTests
             ComponentData.JctOutputParams(69).DisplayStatus = Shown
             MessageManager.Clear()
         End Try
+    End Sub
+
+    ' A scenario's junction line, rebuilt with no parent as an older model file's scenario is
+    ' (Scenario.11.vb: BuildJctScenarioData with ActionType 4, delete), keeps its own data: the
+    ' ActionType codes 1 add, 2 update, 3 compare, 4 delete of CommonStrings.CompareDataString.
+    <Test>
+    Public Sub ScenarioJunctionLineRebuiltWithoutParentKeepsItsData()
+        StartBehindLicenceCheck()
+        Dim Jct As New JunctionCommon
+        Jct.InitializeJctType(JunctionTypeEnum.BRANCH)
+        Jct.Name = "Jct seven"
+        Jct.Elevation = 12.5F
+        Dim Line As String = CStr(Jct.BuildData())
+        Dim Rebuilt As String = ComponentData.ScenarioMgr.BuildJctScenarioData(4, "", Line, "")
+        Dim Read As New JunctionCommon
+        Read.ParseData(Rebuilt)
+        Assert.That(Read.Name, [Is].EqualTo("Jct seven"))
+        Assert.That(Read.Elevation, [Is].EqualTo(12.5F))
+    End Sub
+
+    ' Scenario comparison and the property editor read an object's model data by the codes its
+    ' list gives (GetMDParamDictionary): a pump's 102 type and 154 slurry derating method
+    ' (Pump.13.vb), a new pipe's 41 and 42, shown on the workspace (5) and in the output (-1).
+    <Test>
+    Public Sub ModelDataCodesReadTheObjectsOwnValues()
+        StartBehindLicenceCheck()
+        Dim Index = BuildTwoPipeModel(JunctionTypeEnum.PUMP)
+        Assert.That(JctObj(Index).GetMDParameterValue(102, JunctionTypeEnum.PUMP), [Is].EqualTo("Comp./Fan Curve"))
+        Assert.That(JctObj(Index).GetMDParameterValue(154, JunctionTypeEnum.PUMP), [Is].EqualTo("None - Do Not Derate"))
+        Dim Pipe = PipeObj(PipeIndexFromTag(1))
+        Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnWorkspace), [Is].EqualTo("Shown"))
+        Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnOutput), [Is].EqualTo("Shown"))
     End Sub
 
 End Class
