@@ -26,7 +26,7 @@ Partial Module SOLVMOD2
 
         Dim Pos, FirstPos, LastPos, StepPos As Integer
         Dim Pipe, InEnd, OutEnd, Jct, NextJct, PrevPipe As Integer
-        Dim MdotPipe As Double
+        Dim MdotPipe, MdotPrev As Double
         Dim M1, M2, gamma1, GAMMA2, Z1, Z2 As Double
         Dim Po_1, Po_2, To_1, To_2, T1, T2, Ho_1, Ho_2, P1, P2 As Double
         Dim CP1 As Single
@@ -110,13 +110,12 @@ Partial Module SOLVMOD2
             CalcProp_Known_Ho_Po(Pipe, MdotPipe, Po_1, To_1, Ho_1, P1, T1, M1, Z1, gamma1)
             If FatalSolverErrorExists() Then Exit Sub
 
-            ' Junction loss on the way into the pipe: K times the dynamic pressure, with the
-            ' junction entered from the previous pipe, or left into this pipe at the leg start.
-            If PrevPipe > 0 Then
-                KLoss = KJct(Jct, PrevPipe, Abs(mdot))
-            Else
-                KLoss = KJct(Jct, Pipe, -Abs(mdot))
-            End If
+            ' Junction loss on the way into the pipe: K times the dynamic pressure. KJct takes the
+            ' flow in the given pipe's own orientation and charges a junction's own loss (a valve's
+            ' Cv, say) to the pipe it issues into, the pipe-end losses to each pipe at their end:
+            ' the loss into this pipe, and inside the leg the loss out of the previous one.
+            KLoss = KJct(Jct, Pipe, MdotPipe)
+            If PrevPipe > 0 Then KLoss += KJct(Jct, PrevPipe, MdotPrev)
             If FatalSolverErrorExists() Then Exit Sub
             If KLoss > 0.0# And Po_1 > P1 Then
                 Po_1 = Po_1 - KLoss * (Po_1 - P1)
@@ -195,6 +194,7 @@ Partial Module SOLVMOD2
             To_1 = To_2
             Ho_1 = Ho_2
             PrevPipe = Pipe
+            MdotPrev = MdotPipe
             Jct = NextJct
         Next Pos
 

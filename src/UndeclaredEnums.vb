@@ -2417,12 +2417,16 @@ End Enum
 
 ''' <summary>Used in ValveInstance.vb.</summary>
 Public Enum MinorLossBaseAreaEnum
-    mlbUser
-    mlbUserDiam
-    mlbAttSolverArea
-    mlbAttReducedArea
-    mlbMaxSolverArea
-    mlbMaxReducedArea
+    ' A junction's BaseAreaType codes (GlobalDeclarations.BaseAreaTypeEnum, as the base-area lists
+    ' write them and Valve_Form.19.vb reads them): 0 upstream pipe, 1 downstream pipe, 2 user area,
+    ' 3 user diameter, 4 and 5 their reduced areas; the attached pipe is PipeNumber(1), the other
+    ' PipeNumber(2).
+    mlbUser = 2
+    mlbUserDiam = 3
+    mlbAttSolverArea = 0
+    mlbAttReducedArea = 4
+    mlbMaxSolverArea = 1
+    mlbMaxReducedArea = 5
 End Enum
 
 ''' <summary>Used in ModelData_Mod.8.vb.</summary>

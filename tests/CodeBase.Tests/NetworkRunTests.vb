@@ -1,0 +1,183 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Runs of models beyond one pipe (issue 34), built with the program's API on the workspace and the
+''' junctions' property windows, run through the Run command from behind the licence check
+''' (SolverStart in SteadyRunTests.vb): a branching gas network, and the transient run.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class NetworkRunTests
+
+    Private Api As AFTAPI.AFTAPIService
+
+    <TearDown>
+    Public Sub NewModel()
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew(), Nothing, DialogResult.No)
+    End Sub
+
+    ''' <summary>A new model with standard-library air at 70 deg. F.</summary>
+    Private Sub NewAirModel()
+        StartBehindLicenceCheck()
+        Api = New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Api.AFTAPISetFluid(AFTAPI.RENVEVIAStandardFluids.Air1, 70 + 459.67)
+    End Sub
+
+    ''' <summary>An assigned-pressure junction at 70 deg. F, its entering fluid chosen in its property window.</summary>
+    Private Sub AddAssignedPressure(ByVal Tag As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal Psia As String)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, Tag, X, Y), [Is].Empty)
+        FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(Tag)
+        Dim Cancel As Boolean
+        Dim FormLog = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+                                     Function(F)
+                                         Dim JForm = TryCast(F, AssignedPressure_Form)
+                                         If JForm Is Nothing Then Return False
+                                         JForm.CMB_Fluid.SelectedIndex = 0
+                                         JForm.BTN_OK.PerformClick()
+                                         Return True
+                                     End Function)
+        Assert.That(FormLog.Messages, [Is].Empty)
+        For Each Result In {Api.AFTAPISetAssignedPressureValue(Tag, AFTAPIParameters.APIParamJunctionAssignedPressureInput.PressureSet, Psia, "psia"),
+                            Api.AFTAPISetAssignedPressureValue(Tag, AFTAPIParameters.APIParamJunctionAssignedPressureInput.Temperature, "70", "deg. F")}
+            Assert.That(Result, Does.Contain("<error>None</error>"))
+        Next
+    End Sub
+
+    ''' <summary>A 4 in pipe of steel's roughness (0.0018 in) from one junction to another.</summary>
+    Private Sub AddPipe(ByVal Tag As Integer, ByVal FromJct As Integer, ByVal ToJct As Integer, ByVal Feet As String)
+        Assert.That(Api.AFTAPIAddPipe(Tag, FromJct, ToJct), [Is].Empty)
+        For Each Result In {Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.Length, Feet, "feet"),
+                            Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.ID, "4", "inches"),
+                            Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.RoughnessVal, "0.0018", "inches")}
+            Assert.That(Result, Does.Contain("<error>None</error>"))
+        Next
+    End Sub
+
+    ''' <summary>Analysis > Run, answered with a path for the Save As window and View Output.</summary>
+    Private Sub RunToCompletion(ByVal Name As String)
+        Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), Name & Guid.NewGuid().ToString("N") & ".aro")
+        Dim Log = RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(LastProgress, Does.StartWith("Solution Progress - Complete"))
+    End Sub
+
+    Private Shared Function Value(ByVal Result As String) As Double
+        Dim Found = System.Text.RegularExpressions.Regex.Match(Result, "<value[^>]*>([^<]*)</value>")
+        Assert.That(Found.Success, Result)
+        Return Double.Parse(Found.Groups(1).Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ' Issue 34: J1 100 psia -> P1 (1000 ft) -> branch J2 -> P2 (500 ft) -> J3 90 psia and P3 (800 ft)
+    ' -> J4 85 psia, air at 70 deg. F. By hand (isothermal Darcy-Weisbach with Colebrook, stagnation
+    ' pressures at the junctions): 90.26 psia at J2, 2.552 = 0.548 + 2.004 lbm/s.
+    <Test>
+    Public Sub BranchNetworkAgreesWithHandCalculation()
+        NewAirModel()
+        AddAssignedPressure(1, 100, 200, "100")
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 400, 200), [Is].Empty)
+        AddAssignedPressure(3, 700, 100, "90")
+        AddAssignedPressure(4, 700, 300, "85")
+        AddPipe(1, 1, 2, "1000")
+        AddPipe(2, 2, 3, "500")
+        AddPipe(3, 2, 4, "800")
+        For Jct As Integer = 1 To 4
+            Assert.That(Api.AFTAPISetJunctionCommonValue(Jct, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
+        Next
+        RunToCompletion("BranchNetwork")
+        Dim Flows = {2.552, 0.548, 2.004}
+        For Pipe As Integer = 1 To 3
+            Assert.That(Value(Api.AFTAPIGetPipeOutputValue(Pipe, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].EqualTo(Flows(Pipe - 1)).Within(0.5).Percent, "P" & Pipe)
+        Next
+        Assert.That(Value(Api.AFTAPIGetJunctionCommonOutputValue(2, AFTAPIParameters.APIParamJunctionCommonOutput.PressureStagnationInlet, "psia")), [Is].EqualTo(90.26).Within(0.5).Percent)
+    End Sub
+
+    ' Issue 34: a transient run (the XTS module; the test stands in for the module check-out) of
+    ' J1 100 psia -> P1 -> valve J2 (Cv 500), closing from 2 s to 4 s to 2 % of its Cv -> P2 -> J3
+    ' 90 psia, 0 to 4 s in steps of 1 s; the pressure at the valve, graphed against time on Graph
+    ' Results, rises after the closure from the run's 93.5 psia towards J1's 100 psia. (Shut to 0 %, each
+    ' step after the closure takes some 500 flow iterations, near half a minute.)
+    <Test>
+    Public Sub TransientValveClosureRaisesPressureAtValve()
+        NewAirModel()
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            AddAssignedPressure(1, 100, 200, "100")
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 2, 400, 200), [Is].Empty)
+            AddAssignedPressure(3, 700, 200, "90")
+            AddPipe(1, 1, 2, "1000")
+            AddPipe(2, 2, 3, "500")
+            For Jct As Integer = 1 To 3
+                Assert.That(Api.AFTAPISetJunctionCommonValue(Jct, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
+            Next
+            ' Analysis > Transient, then Analysis > Transient Control.
+            FORMMDI.tb_Analysis_Transient.PerformClick()
+            Assert.That(FORMMDI.AnalysisType, [Is].EqualTo(analysisTypeEnum.analysisTypeTransientXTS))
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_TransientControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    Dim UC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_TransientDurationUC_Fathom)().First()
+                    UC.TXT_StartTime.Text = "0"
+                    UC.TXT_StopTime.Text = "4"
+                    UC.TXT_TimeStepSize.Text = "1"
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            ' The valve's window: its transient in % of the steady Cv against absolute time.
+            FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(2)
+            Dim Cancel As Boolean
+            Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+                Function(F)
+                    Dim VForm = TryCast(F, Valve_Form)
+                    If VForm Is Nothing Then Return False
+                    VForm.OPT_Loss_CvConstant.Checked = True
+                    VForm.TXT_Loss.Text = "500"
+                    VForm.TXT_xt.Text = "0.7"
+                    VForm.OPT_AbsoluteTransient_Relative.Checked = True
+                    VForm.OPT_StartTransient_Time.Checked = True
+                    With VForm.GRD_TransientData_FirstTransient
+                        If .Rows < 4 Then .Rows = 4
+                        Dim Rows = {({"0", "100", "100"}), ({"2", "100", "100"}), ({"4", "2", "100"})}
+                        For R = 0 To 2
+                            For C = 0 To 2
+                                .TextMatrix(R + 1, C + 1) = Rows(R)(C)
+                            Next
+                        Next
+                    End With
+                    VForm.BTN_OK.PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Messages, [Is].Empty)
+            RunToCompletion("TransientValve")
+            Assert.That(IO.File.Exists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath))
+            ' Graph Results: the XTS page, general junctions, J2, its stagnation pressure against time.
+            Log = RunWithDialogs(Sub()
+                                     FORMMDI.SetActiveForm(FormGraphTabber)
+                                     With FORMGraphData
+                                         .tab_Specs.SelectedTabPage = .tab_XTS
+                                         .cmb_XTSTypes.SelectedIndex = .cmb_XTSTypes.RENVEVIAListGetIndex(ComponentData.objtypesEnum.objtypeJctTransient)
+                                         .chklst_XTSObjects.SetItemChecked(.chklst_XTSObjects.RENVEVIAListGetIndex(2), True)
+                                         Dim Pressure = .cmb_XTSParameterY.Items.Cast(Of AFTListItem)().First(Function(It) It.Name.StartsWith("Pressure Stagnation")).Value
+                                         For Each Node As DevExpress.XtraTreeList.Nodes.TreeListNode In .tvw_XTSParameters.tvw_Params.Nodes
+                                             Node.SetValue(.tvw_XTSParameters.clParameter, Pressure)
+                                         Next
+                                         Assert.That(.GenerateNewGraph(True), [Is].True, String.Join(" | ", FORMGraph.ErrorMessages.Cast(Of Object)))
+                                     End With
+                                 End Sub, Nothing)
+            Assert.That(Log.Messages, [Is].Empty)
+            Dim Points As New List(Of DevExpress.XtraCharts.SeriesPoint)
+            For Each Series As DevExpress.XtraCharts.Series In FORMGraph.GetGraphs()(0).GRA_Data.Series
+                Points.AddRange(Series.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint))
+            Next
+            Dim Before = Points.Where(Function(P) P.NumericalArgument <= 2).Max(Function(P) P.Values(0))
+            Dim After = Points.Where(Function(P) P.NumericalArgument >= 4).Min(Function(P) P.Values(0))
+            Assert.That(After, [Is].GreaterThan(Before + 5), "psia at J2 before and after the closure")
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
+End Class
