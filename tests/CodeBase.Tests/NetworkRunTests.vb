@@ -12,7 +12,7 @@ Public Class NetworkRunTests
 
     <TearDown>
     Public Sub NewModel()
-        RunWithDialogs(Sub() FORMMDI.MNU_FileNew(), Nothing, DialogResult.No)
+        NewModelClearingOutput()
     End Sub
 
     ''' <summary>A new model with standard-library air at 70 deg. F.</summary>

@@ -174,6 +174,22 @@ Friend Module SolverStart
                End Function
     End Function
 
+    ''' <summary>
+    ''' File > New after a run, the model not saved and its results cleared: No to saving, OK to the
+    ''' confirmation that the results go. Later tests start with no output (with output, a change of
+    ''' unit system rebuilds the Output window through ViewResults and its licence check).
+    ''' </summary>
+    Friend Sub NewModelClearingOutput()
+        Dim Log = RunWithDialogs(Sub() FORMMDI.MNU_FileNew(),
+                                 Function(F As Form)
+                                     If Not TypeOf F Is General_RadioButtons_Form Then Return False
+                                     CType(F, General_RadioButtons_Form).BTN_OK.PerformClick()
+                                     Return True
+                                 End Function, DialogResult.No)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(CBool(OutputData.IsThereOutput), [Is].False)
+    End Sub
+
 End Module
 
 ''' <summary>
@@ -237,7 +253,7 @@ Public Class SteadyRunTests
 
     <TearDown>
     Public Sub NewModel()
-        RunWithDialogs(Sub() FORMMDI.MNU_FileNew(), Nothing, DialogResult.No)
+        NewModelClearingOutput()
     End Sub
 
     Private Function PipeOutput(ByVal Parameter As AFTAPIParameters.APIParamPipeOutput, ByVal Units As String) As Double
