@@ -15,82 +15,26 @@ Public Class NetworkRunTests
         NewModelClearingOutput()
     End Sub
 
-    ''' <summary>A new model with standard-library air at 70 deg. F.</summary>
-    Private Sub NewAirModel()
-        StartBehindLicenceCheck()
-        Api = New AFTAPI.AFTAPIService
-        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
-        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
-        Api.AFTAPISetFluid(AFTAPI.RENVEVIAStandardFluids.Air1, 70 + 459.67)
-    End Sub
-
-    ''' <summary>An assigned-pressure junction at 70 deg. F, its entering fluid chosen in its property window.</summary>
-    Private Sub AddAssignedPressure(ByVal Tag As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal Psia As String)
-        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, Tag, X, Y), [Is].Empty)
-        FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(Tag)
-        Dim Cancel As Boolean
-        Dim FormLog = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
-                                     Function(F)
-                                         Dim JForm = TryCast(F, AssignedPressure_Form)
-                                         If JForm Is Nothing Then Return False
-                                         JForm.CMB_Fluid.SelectedIndex = 0
-                                         JForm.BTN_OK.PerformClick()
-                                         Return True
-                                     End Function)
-        Assert.That(FormLog.Messages, [Is].Empty)
-        For Each Result In {Api.AFTAPISetAssignedPressureValue(Tag, AFTAPIParameters.APIParamJunctionAssignedPressureInput.PressureSet, Psia, "psia"),
-                            Api.AFTAPISetAssignedPressureValue(Tag, AFTAPIParameters.APIParamJunctionAssignedPressureInput.Temperature, "70", "deg. F")}
-            Assert.That(Result, Does.Contain("<error>None</error>"))
-        Next
-    End Sub
-
-    ''' <summary>A 4 in pipe of steel's roughness (0.0018 in) from one junction to another.</summary>
-    Private Sub AddPipe(ByVal Tag As Integer, ByVal FromJct As Integer, ByVal ToJct As Integer, ByVal Feet As String)
-        Assert.That(Api.AFTAPIAddPipe(Tag, FromJct, ToJct), [Is].Empty)
-        For Each Result In {Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.Length, Feet, "feet"),
-                            Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.ID, "4", "inches"),
-                            Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.RoughnessVal, "0.0018", "inches")}
-            Assert.That(Result, Does.Contain("<error>None</error>"))
-        Next
-    End Sub
-
-    ''' <summary>Analysis > Run, answered with a path for the Save As window and View Output.</summary>
-    Private Sub RunToCompletion(ByVal Name As String)
-        Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), Name & Guid.NewGuid().ToString("N") & ".aro")
-        Dim Log = RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
-        Assert.That(Log.Failure, [Is].Null)
-        Assert.That(Log.Messages, [Is].Empty)
-        Assert.That(LastProgress, Does.StartWith("Solution Progress - Complete"))
-    End Sub
-
-    Private Shared Function Value(ByVal Result As String) As Double
-        Dim Found = System.Text.RegularExpressions.Regex.Match(Result, "<value[^>]*>([^<]*)</value>")
-        Assert.That(Found.Success, Result)
-        Return Double.Parse(Found.Groups(1).Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
-    End Function
-
     ' Issue 34: J1 100 psia -> P1 (1000 ft) -> branch J2 -> P2 (500 ft) -> J3 90 psia and P3 (800 ft)
     ' -> J4 85 psia, air at 70 deg. F. By hand (isothermal Darcy-Weisbach with Colebrook, stagnation
     ' pressures at the junctions): 90.26 psia at J2, 2.552 = 0.548 + 2.004 lbm/s.
     <Test>
     Public Sub BranchNetworkAgreesWithHandCalculation()
-        NewAirModel()
-        AddAssignedPressure(1, 100, 200, "100")
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
         Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 400, 200), [Is].Empty)
-        AddAssignedPressure(3, 700, 100, "90")
-        AddAssignedPressure(4, 700, 300, "85")
-        AddPipe(1, 1, 2, "1000")
-        AddPipe(2, 2, 3, "500")
-        AddPipe(3, 2, 4, "800")
-        For Jct As Integer = 1 To 4
-            Assert.That(Api.AFTAPISetJunctionCommonValue(Jct, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
-        Next
+        AddAssignedPressure(Api, 3, 700, 100, "90")
+        AddAssignedPressure(Api, 4, 700, 300, "85")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "500")
+        AddPipe(Api, 3, 2, 4, "800")
+        Assert.That(Api.AFTAPISetJunctionCommonValue(2, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
         RunToCompletion("BranchNetwork")
         Dim Flows = {2.552, 0.548, 2.004}
         For Pipe As Integer = 1 To 3
-            Assert.That(Value(Api.AFTAPIGetPipeOutputValue(Pipe, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].EqualTo(Flows(Pipe - 1)).Within(0.5).Percent, "P" & Pipe)
+            Assert.That(OutputValue(Api.AFTAPIGetPipeOutputValue(Pipe, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].EqualTo(Flows(Pipe - 1)).Within(0.5).Percent, "P" & Pipe)
         Next
-        Assert.That(Value(Api.AFTAPIGetJunctionCommonOutputValue(2, AFTAPIParameters.APIParamJunctionCommonOutput.PressureStagnationInlet, "psia")), [Is].EqualTo(90.26).Within(0.5).Percent)
+        Assert.That(OutputValue(Api.AFTAPIGetJunctionCommonOutputValue(2, AFTAPIParameters.APIParamJunctionCommonOutput.PressureStagnationInlet, "psia")), [Is].EqualTo(90.26).Within(0.5).Percent)
     End Sub
 
     ' Issue 34: a transient run (the XTS module; the test stands in for the module check-out) of
@@ -100,18 +44,16 @@ Public Class NetworkRunTests
     ' step after the closure takes some 500 flow iterations, near half a minute.)
     <Test>
     Public Sub TransientValveClosureRaisesPressureAtValve()
-        NewAirModel()
+        Api = NewAirModel()
         Dim OldXTS = XTSEnabled
         XTSEnabled = True
         Try
-            AddAssignedPressure(1, 100, 200, "100")
+            AddAssignedPressure(Api, 1, 100, 200, "100")
             Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 2, 400, 200), [Is].Empty)
-            AddAssignedPressure(3, 700, 200, "90")
-            AddPipe(1, 1, 2, "1000")
-            AddPipe(2, 2, 3, "500")
-            For Jct As Integer = 1 To 3
-                Assert.That(Api.AFTAPISetJunctionCommonValue(Jct, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
-            Next
+            AddAssignedPressure(Api, 3, 700, 200, "90")
+            AddPipe(Api, 1, 1, 2, "1000")
+            AddPipe(Api, 2, 2, 3, "500")
+            Assert.That(Api.AFTAPISetJunctionCommonValue(2, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
             ' Analysis > Transient, then Analysis > Transient Control.
             FORMMDI.tb_Analysis_Transient.PerformClick()
             Assert.That(FORMMDI.AnalysisType, [Is].EqualTo(analysisTypeEnum.analysisTypeTransientXTS))

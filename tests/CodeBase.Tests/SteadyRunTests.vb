@@ -174,6 +174,68 @@ Friend Module SolverStart
                End Function
     End Function
 
+    ''' <summary>A new model with standard-library air at 70 deg. F; returns the API it was made with.</summary>
+    Friend Function NewAirModel() As AFTAPI.AFTAPIService
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+        Api.AFTAPISetFluid(AFTAPI.RENVEVIAStandardFluids.Air1, 70 + 459.67)
+        Return Api
+    End Function
+
+    ''' <summary>
+    ''' An assigned-pressure junction at 70 deg. F and elevation 0, its entering fluid chosen in its
+    ''' property window (the API has no such parameter).
+    ''' </summary>
+    Friend Sub AddAssignedPressure(ByVal Api As AFTAPI.AFTAPIService, ByVal Tag As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal Psia As String)
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, Tag, X, Y), [Is].Empty)
+        FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(Tag)
+        Dim Cancel As Boolean
+        Dim FormLog = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+                                     Function(F)
+                                         Dim JForm = TryCast(F, AssignedPressure_Form)
+                                         If JForm Is Nothing Then Return False
+                                         JForm.CMB_Fluid.SelectedIndex = 0
+                                         JForm.BTN_OK.PerformClick()
+                                         Return True
+                                     End Function)
+        Assert.That(FormLog.Messages, [Is].Empty)
+        For Each Result In {Api.AFTAPISetAssignedPressureValue(Tag, AFTAPIParameters.APIParamJunctionAssignedPressureInput.PressureSet, Psia, "psia"),
+                            Api.AFTAPISetAssignedPressureValue(Tag, AFTAPIParameters.APIParamJunctionAssignedPressureInput.Temperature, "70", "deg. F"),
+                            Api.AFTAPISetJunctionCommonValue(Tag, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet")}
+            Assert.That(Result, Does.Contain("<error>None</error>"))
+        Next
+    End Sub
+
+    ''' <summary>A 4 in pipe of steel's roughness (0.0018 in) from one junction to another.</summary>
+    Friend Sub AddPipe(ByVal Api As AFTAPI.AFTAPIService, ByVal Tag As Integer, ByVal FromJct As Integer, ByVal ToJct As Integer, ByVal Feet As String)
+        Assert.That(Api.AFTAPIAddPipe(Tag, FromJct, ToJct), [Is].Empty)
+        For Each Result In {Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.Length, Feet, "feet"),
+                            Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.ID, "4", "inches"),
+                            Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.RoughnessVal, "0.0018", "inches")}
+            Assert.That(Result, Does.Contain("<error>None</error>"))
+        Next
+    End Sub
+
+    ''' <summary>Analysis > Run, answered with a path for the Save As window and View Output.</summary>
+    Friend Sub RunToCompletion(ByVal Name As String)
+        Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), Name & Guid.NewGuid().ToString("N") & ".aro")
+        Dim Log = RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(LastProgress, Does.StartWith("Solution Progress - Complete"))
+    End Sub
+
+    ''' <summary>The number in an API output answer's value element.</summary>
+    Friend Function OutputValue(ByVal Result As String) As Double
+        Dim Found = System.Text.RegularExpressions.Regex.Match(Result, "<value[^>]*>([^<]*)</value>")
+        Assert.That(Found.Success, Result)
+        Dim Value As Double
+        Assert.That(Double.TryParse(Found.Groups(1).Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Value), Result)
+        Return Value
+    End Function
+
     ''' <summary>
     ''' File > New after a run, the model not saved and its results cleared: No to saving, OK to the
     ''' confirmation that the results go. Later tests start with no output (with output, a change of
@@ -212,43 +274,11 @@ Public Class SteadyRunTests
     ''' shipped standard fluid library, run through the Run command; View Output is pressed.
     ''' </summary>
     Private Sub RunOnePipeAirModel()
-        StartBehindLicenceCheck()
-        Api = New AFTAPI.AFTAPIService
-        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
-        Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
-        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 200), [Is].Empty)
-        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 500, 200), [Is].Empty)
-        Assert.That(Api.AFTAPIAddPipe(1, 1, 2), [Is].Empty)
-        Api.AFTAPISetFluid(AFTAPI.RENVEVIAStandardFluids.Air1, 70 + 459.67)
-        For Jct As Integer = 1 To 2
-            ' The junction's property window: the fluid that enters there (the API has no such parameter).
-            FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(Jct)
-            Dim Cancel As Boolean
-            Dim FormLog = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
-                                         Function(F)
-                                             Dim JForm = TryCast(F, AssignedPressure_Form)
-                                             If JForm Is Nothing Then Return False
-                                             JForm.CMB_Fluid.SelectedIndex = 0
-                                             JForm.BTN_OK.PerformClick()
-                                             Return True
-                                         End Function)
-            Assert.That(FormLog.Messages, [Is].Empty)
-            For Each Result In {Api.AFTAPISetAssignedPressureValue(Jct, AFTAPIParameters.APIParamJunctionAssignedPressureInput.PressureSet, If(Jct = 1, "100", "90"), "psia"),
-                                Api.AFTAPISetAssignedPressureValue(Jct, AFTAPIParameters.APIParamJunctionAssignedPressureInput.Temperature, "70", "deg. F"),
-                                Api.AFTAPISetJunctionCommonValue(Jct, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet")}
-                Assert.That(Result, Does.Contain("<error>None</error>"))
-            Next
-        Next
-        For Each Result In {Api.AFTAPISetPipeValue(1, AFTAPIParameters.APIParamPipeInput.Length, "1000", "feet"),
-                            Api.AFTAPISetPipeValue(1, AFTAPIParameters.APIParamPipeInput.ID, "4", "inches"),
-                            Api.AFTAPISetPipeValue(1, AFTAPIParameters.APIParamPipeInput.RoughnessVal, "0.0018", "inches")}
-            Assert.That(Result, Does.Contain("<error>None</error>"))
-        Next
-        Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "SteadyRun" & Guid.NewGuid().ToString("N") & ".aro")
-        Dim Log = RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
-        Assert.That(Log.Failure, [Is].Null)
-        Assert.That(Log.Messages, [Is].Empty)
-        Assert.That(LastProgress, Does.StartWith("Solution Progress - Complete"))
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        RunToCompletion("SteadyRun")
     End Sub
 
     <TearDown>
@@ -257,12 +287,7 @@ Public Class SteadyRunTests
     End Sub
 
     Private Function PipeOutput(ByVal Parameter As AFTAPIParameters.APIParamPipeOutput, ByVal Units As String) As Double
-        Dim Result As String = Api.AFTAPIGetPipeOutputValue(1, Parameter, Units)
-        Dim Found = System.Text.RegularExpressions.Regex.Match(Result, "<value[^>]*>([^<]*)</value>")
-        Assert.That(Found.Success, Result)
-        Dim Value As Double
-        Assert.That(Double.TryParse(Found.Groups(1).Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Value), Result)
-        Return Value
+        Return OutputValue(Api.AFTAPIGetPipeOutputValue(1, Parameter, Units))
     End Function
 
     ' F1: a one-pipe gas run agrees with the hand calculation (issue 33).
