@@ -219,12 +219,13 @@ Partial Friend Class TransferPipeLayout_Form
             'Update pipe dimensions and check that pipes and junctions are defined
             If FormUsage = FormUsageEnum.FormUsageENumPCF Then
                 ' PipeObj and JctObj are used from index 1, so slot 0 is skipped.
-                For i As Integer = 1 To UBound(PipeObj)
+                ' The model's counts bound the loops: after File > New the arrays keep an empty slot.
+                For i As Integer = 1 To MaxPipeIndex
                     PipeObj(i).UpdatePipeOnMSTAndIDChange(True)
                     PipeObj(i).IsPipeDefined(True, False)
                 Next
 
-                For i As Integer = 1 To UBound(JctObj)
+                For i As Integer = 1 To MaxJctIndex
                     JctObj(i).IsJctDefined(False, True)
                 Next
 

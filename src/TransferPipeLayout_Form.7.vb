@@ -413,6 +413,9 @@ Partial Friend Class TransferPipeLayout_Form
                     Next
 
                 End If
+                ' The tee's point is made new from the pipe's coordinates; like every node it
+                ' takes its elevation from the node's Y.
+                If ot IsNot Nothing Then intersection1.PCFPoints.Item(0).Elevation = NodePoints(point).Elevation
                 intersectionCt += 1
             End If
         Next
