@@ -8,12 +8,16 @@ Partial Module ASME97Steam_Mod
     Private Const DensityProp As Integer = 4
     Private Const VolumeProp As Integer = 5
     Private Const EntropyProp As Integer = 6
+    ' The three saturation selectors are the callers' stmcalcPropEnum codes: SteamCalcProp passes
+    ' stmcalcSaturatedLiquid (9) for the liquid line, stmcalcSaturatedVapor (10) for the vapor
+    ' line (GetSaturationTemperature, UpdateTSatForAxialPoints, the steam limits in
+    ' ASME97Steam_Mod.vb) and stmcalcQuality (8) for a given vapor fraction.
     ''' <summary>Saturated liquid (quality 0).</summary>
-    Private Const QualityProp As Integer = 8
+    Private Const QualityProp As Integer = Fluid_Mod.stmcalcPropEnum.stmcalcSaturatedLiquid
     ''' <summary>Saturated vapor (quality 1).</summary>
-    Private Const VaporQualityProp As Integer = 9
+    Private Const VaporQualityProp As Integer = Fluid_Mod.stmcalcPropEnum.stmcalcSaturatedVapor
     ''' <summary>Two-phase mixture with a given vapor fraction.</summary>
-    Private Const FractionProp As Integer = 10
+    Private Const FractionProp As Integer = Fluid_Mod.stmcalcPropEnum.stmcalcQuality
 
     ' Saturation state (stateSaturation): 0 liquid, 1 vapor, 2 mixture.
     Private Const LiquidState As Integer = 0

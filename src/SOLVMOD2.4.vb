@@ -134,8 +134,9 @@ Partial Module SOLVMOD2
         Select Case ComponentData.SystemData.ProjectFluid(1).FluidType
             ' Pure fluid types force NumberOfPureFluids to 1. Everything sized from it below, such
             ' as OldConcentration and the DimArraysToNumFluids arrays, depends on it being set
-            ' first.
-            Case FluidType.LatestREFPROP, FluidType.REFPROP, FluidType.SingleFluid 'Pure fluids
+            ' first. ASME '97 steam (the fluid panel's type 4) is one pure fluid too: the property
+            ' loop below sets its Mw and Rg ("Case 4 'Water") and nothing else counts its fluids.
+            Case FluidType.LatestREFPROP, FluidType.REFPROP, FluidType.SingleFluid, GlobalDeclarations.FluidTypeEnum.Steam 'Pure fluids
                 NumberOfPureFluids = 1
                 ComponentData.SolutionData.ConcentrationBalance = False
 

@@ -4464,10 +4464,13 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.11.vb.</summary>
 Public Enum ConnectionEnum
-    Access
-    SQLServer
-    JSON
-    JSON_API
+    ' SystemData.DatabaseSource codes, as Load_ProjectFluids compares them: the single-fluid
+    ' libraries (standard, ASME '97 steam) list their one fluid, Chempak and REFPROP their project
+    ' fluids and mixtures; the fluid panel pairs them so (AS_Fluid_GasUC.4.vb Load_SystemData).
+    Access = FluidDatabase.AFTStandard
+    SQLServer = FluidDatabase.Engineering
+    JSON = FluidDatabase.Chempak
+    JSON_API = FluidDatabase.RefProp
 End Enum
 
 ''' <summary>Used in Workspace_Mod.vb.</summary>
