@@ -2694,9 +2694,9 @@ Friend Module GlobalDeclarations
         Jct_Special_Event = 68
         Jct_ValveMember = 69
         ampty = 70
-        jcttypeBoundary = 71
-        jcttypeBC = 72
-        jcttypeBC_Flow = 73
+        jcttypeBoundary = TANK ' DP_Jct's pressure boundary with no DP of its own: the tank, which InOutJctPress treats as it does a one-pipe assigned pressure
+        jcttypeBC = PRESSURE_KNOWN ' DP_Jct's pressure boundary: the assigned pressure (jcttypeEnum.JctBoundedPressureType, eJctType.jcConstantPressure)
+        jcttypeBC_Flow = FLOW_KNOWN ' DP_Jct's flow boundary: the assigned flow (jcttypeEnum.JctBoundedFlowType)
         jcttypeCV_2Pipes = 74
         jcttypeCV_1Pipe = 75
         jcttypePurge = 76

@@ -5910,8 +5910,8 @@ End Enum
 
 ''' <summary>Used in SolveMod.27.vb.</summary>
 Public Enum JctSolutionStatusEnum
-    jctsolutionstatusError
-    jctsolutionstatusNotSolved
+    jctsolutionstatusError = 8 ' the lowest closed-side SolutionStatus: the solver writes 0, 8, 9 and 10 (SolveMod.63.vb, SolveMod.47.vb) and InOutJctPress/InOutJctTemp flag 8, 9 and 10 as no solution (SolveMod.36.vb); as SolutionStatusEnum.JctIsBad
+    jctsolutionstatusNotSolved = 1 ' its generated number, kept: 1 followed 0 before jctsolutionstatusError took 8
 End Enum
 
 ''' <summary>Used in SolveMod.39.vb.</summary>

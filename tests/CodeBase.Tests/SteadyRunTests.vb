@@ -318,6 +318,9 @@ Public Class SteadyRunTests
         Assert.That(Cell(FORMOutput.GRD_PipeOutput, 1, "Pressure Static Outlet"), [Is].EqualTo(89.79).Within(0.5).Percent)
         Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 1, "Pressure Static Inlet"), [Is].EqualTo(99.81).Within(0.5).Percent)
         Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Mass Flow Rate"), [Is].EqualTo(HandMassFlow).Within(0.5).Percent)
+        ' J2's inlet is where the flow arrives from P1 (issue 39): the pipe's outlet, and J2's own 90 psia.
+        Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Pressure Static Inlet"), [Is].EqualTo(89.79).Within(0.5).Percent)
+        Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Pressure Stagnation Inlet"), [Is].EqualTo(90.0).Within(0.5).Percent)
     End Sub
 
     ' F3: Graph Results plots the static pressure along the pipe, and only that (no maximum or minimum series).
