@@ -39,11 +39,11 @@ Partial Module Optimization_Mod
 
     Private GSCBeta As Double   'Maintains the beta objective function value when using GSC
 
-    Private intParam() As Integer
+    Private intParam(7) As Integer
 
     'Save the set of IPRM and RPRM values used for continuous optimization so we can rerun them directly in GSC optimization
-    Friend IPRMSaveContinuous() As Integer
-    Friend RPRMSaveContinuous() As Double
+    Friend IPRMSaveContinuous(20) As Integer
+    Friend RPRMSaveContinuous(20) As Double
 
     'Initialize the DOT control parameters
     Friend Sub InitializeDOT(Optional ByVal CurrentTimeStep As Integer = 0)

@@ -795,8 +795,8 @@ Partial Module Optimization_Mod
     ''' <summary>
     ''' These receive the first 20 entries of IPRM and RPRM in InitializeDOC.
     ''' </summary>
-    Friend IPRMSaveDiscrete() As Integer
-    Friend RPRMSaveDiscrete() As Double
+    Friend IPRMSaveDiscrete(20) As Integer
+    Friend RPRMSaveDiscrete(20) As Double
 #End Region
 
 End Module

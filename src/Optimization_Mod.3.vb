@@ -14,8 +14,10 @@ Partial Module Optimization_Mod
 
     '********************************************************************************************************
 
-    Private RPRM() As Double
-    Private IPRM() As Integer
+    ' Indexes 1 to 20 are used (EraseOptParameters and InitializeDOT zero them, the optimiser calls
+    ' copy 20 at a time); the arrays stay allocated from here on.
+    Private RPRM(20) As Double
+    Private IPRM(20) As Integer
 
     Friend Sub ReadOptimizationControlFromFile(ByRef LocalUDT As OptimizationInfo, ByRef FileNum As Integer)
 

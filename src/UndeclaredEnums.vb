@@ -5865,7 +5865,7 @@ End Enum
 
 ''' <summary>Used in SolveMod.76.vb.</summary>
 Public Enum OptCtrlEnum
-    IndexOptDebug
+    IndexOptDebug = Optimization_Mod.DOTCtrlEnum.DOTCtrlOPTDEBUG ' DOTCtrlData(19), "Print Text Debug File" (Optimization_Mod.31.vb)
 End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
