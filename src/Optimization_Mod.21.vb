@@ -72,65 +72,6 @@ Partial Module Optimization_Mod
     Private FBST1
 
     ''' <summary>
-    ''' The body is empty because DllImport routes the call to the native export. Cdecl must match
-    ''' that export's calling convention.
-    ''' </summary>
-    <DllImport("visualdoc.dll", EntryPoint:="CloseDOTOut", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub CloseDOTOut()
-    End Sub
-
-    ' Further exports of the same native optimizer. Arrays are passed by their first element
-    ' (ByRef), so the native code sees the whole array from that element on.
-
-    <DllImport("visualdoc.dll", EntryPoint:="RedirectDOTOut", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub RedirectDOTOut(ByVal FileName As String)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="OPTIM", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub OPTIM(ByRef Info As Integer, ByRef IntParam As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef G As Double, ByRef RPRM As Double, ByRef IPRM As Integer, ByRef WK As Double, ByRef IWK As Integer, ByRef OBJ As Double)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="DOT", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub DOT(ByRef Info As Integer, ByRef Method As Integer, ByRef IPRINT As Integer, ByRef NDV As Integer, ByRef NCON As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef OBJ As Double, ByRef MinMax As Integer, ByRef G As Double, ByRef RPRM As Double, ByRef IPRM As Integer, ByRef WK As Double, ByRef NRWK As Integer, ByRef IWK As Integer, ByRef NRIWK As Integer)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="ALLDOT", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub ALLDOT(ByRef Info As Integer, ByRef Method As Integer, ByRef IPRINT As Integer, ByRef NDV As Integer, ByRef NCON As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef OBJ As Double, ByRef MinMax As Integer, ByRef G As Double, ByRef RPRM As Double, ByRef IPRM As Integer, ByRef WK As Double, ByRef NRWK As Integer, ByRef IWK As Integer, ByRef NRIWK As Integer, ByRef DISCRT As Double, ByRef IDISCR As Integer)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="ALLDOTC", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub ALLDOTC(ByRef Info As Integer, ByRef Method As Integer, ByRef IPRINT As Integer, ByRef NDV As Integer, ByRef NCON As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef OBJ As Double, ByRef MinMax As Integer, ByRef G As Double, ByRef RPRM As Double, ByRef IPRM As Integer, ByRef WK As Double, ByRef NRWK As Integer, ByRef IWK As Integer, ByRef NRIWK As Integer, ByRef DISCRT As Double, ByRef IDISCR As Integer)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="DOT003", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub DOT003(ByRef NGrad As Integer, ByRef NDV As Integer, ByRef OBJ As Double, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef NFDG As Integer, ByRef IWK As Integer, ByRef G As Double, ByRef GSAV As Double, ByRef FDCH As Double, ByRef FDCHM As Double, ByRef IPRM As Integer, ByRef WK1 As Double, ByRef WK2 As Double, ByRef XSAV As Double, ByRef NXFD As Integer, ByRef OBJS As Double, ByRef DX1 As Double)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="DOT003_OLD", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub DOT003_OLD(ByRef NGrad As Integer, ByRef OBJ As Double, ByRef NDV As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef NFDG As Integer, ByRef IWK As Integer, ByRef G As Double, ByRef GSAV As Double, ByRef FDCH As Double, ByRef FDCHM As Double, ByRef WK1 As Double, ByRef WK2 As Double, ByRef XSAV As Double, ByRef NXFD As Integer, ByRef OBJS As Double, ByRef DX1 As Double, ByRef IPRM As Integer, ByRef RPRM As Double)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="DOT510", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub DOT510(ByRef NDV As Integer, ByRef NCON As Integer, ByRef Method As Integer, ByRef NRWK As Integer, ByRef NRWKMN As Integer, ByRef NRWKD As Integer, ByRef NRWMX As Integer, ByRef NRIWK As Integer, ByRef NSTORE As Integer, ByRef NGMAX As Integer, ByRef XL As Double, ByRef XU As Double, ByRef MAXINT As Integer, ByRef IERR As Integer)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="DOTSTR", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub DOTSTR(ByRef NDV As Integer, ByRef NCON As Integer, ByRef Method As Integer, ByRef NRWK As Integer, ByRef NRWKMN As Integer, ByRef NRWKD As Integer, ByRef NRWMX As Integer, ByRef NRIWK As Integer, ByRef NSTORE As Integer, ByRef NGMAX As Integer, ByRef XL As Double, ByRef XU As Double, ByRef MAXINT As Integer, ByRef IERR As Integer, ByRef ArrayBase As Integer)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="DOC", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub DOC(ByRef IGOTO As Integer, ByRef IPRINT As Integer, ByRef X As Double, ByRef XC As Double, ByRef XL As Double, ByRef XU As Double, ByRef NDV As Integer, ByRef NCON As Integer, ByRef OBJC As Double, ByRef GC As Double, ByRef IDISCR As Integer, ByRef DISCRT As Double, ByRef XBND As Double, ByRef NRXBND As Integer, ByRef NCXBND As Integer, ByRef BX As Double, ByRef IBX As Integer, ByRef BXL As Double, ByRef BXU As Double, ByRef XBST As Double, ByRef WK As Double, ByRef NRWK As Integer, ByRef IWK As Integer, ByRef NRIWK As Integer, ByRef G As Double, ByRef RPRM As Double, ByRef IPRM As Integer, ByRef OBJ As Double, ByRef NDVTOT As Integer, ByRef IFIL As Integer, ByRef IPRDOC As Integer, ByRef II As Integer, ByRef JJ As Integer, ByRef J1 As Integer, ByRef K1 As Integer, ByRef FBST As Double, ByRef CTSAV As Double, ByRef ICYC As Integer, ByRef NSEP As Integer, ByRef NOPT As Integer, ByRef FBST1 As Double, ByRef IFATHM As Integer, ByRef ICOUNT1 As Integer, ByRef NODES1 As Integer, ByRef NODEST As Integer, ByRef NODE1 As Integer, ByRef NODE2 As Integer, ByRef N1 As Integer)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="CPSO", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub CPSO(ByRef Info As Integer, ByRef ITemp As Integer, ByRef PopSize As Integer, ByRef XUser As Double, ByRef IPRM2 As Integer, ByRef NDV As Integer, ByRef NCON As Integer, ByRef XL As Double, ByRef XU As Double, ByRef XRef As Integer, ByRef NDV2 As Integer, ByRef DiscreteSet As Double, ByRef IPRM As Integer, ByRef RPRM As Double, ByRef XGenerated As Double, ByRef XObjectives As Double, ByRef G As Double)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="CNSGA2", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub CNSGA2(ByRef Info As Integer, ByRef ITemp As Integer, ByRef PopSize As Integer, ByRef XUser As Double, ByRef IPRM2 As Integer, ByRef NDV As Integer, ByRef NCON As Integer, ByRef NOBJ As Integer, ByRef XL As Double, ByRef XU As Double, ByRef XRef As Integer, ByRef NDV2 As Integer, ByRef DiscreteSet As Double, ByRef IPRM As Integer, ByRef RPRM As Double, ByRef XGenerated As Double, ByRef XObjectives As Double, ByRef G As Double, ByRef ParetoArray As Integer, ByRef ParetoDvars As Double, ByRef ParetoWorstCons As Double, ByRef ParetoObjs As Double)
-    End Sub
-
-    ''' <summary>
     ''' A repeat call does little: the output file is closed only while OptOutFileOpen is set, and
     ''' the method is restored only while TempOptMethod is nonzero.
     ''' </summary>

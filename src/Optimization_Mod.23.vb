@@ -14,9 +14,6 @@ Partial Module Optimization_Mod
 	Private DX1 As Double
 
 #Region "Optimization GA"
-	Private Declare Sub vdocga Lib "VDOCGA.dll" Alias "_vdocga@36" (ByRef pnInfo As Integer, nDvar As Integer, NCON As Integer,
-											ByRef pIPRM As Integer, ByRef pRPRM As Double, ByRef pDvarMax As Integer,
-											ByRef pObj As Double, ByRef pCon As Double, ByRef pDesign As Integer)
 
 	' VDOCGA Control Parameters
 
