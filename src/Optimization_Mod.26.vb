@@ -279,7 +279,10 @@ Exit_Line:
 
         Select Case JunctionType
 
-            Case JunctionTypeEnum.AdverseSourceSink
+            ' Each list below is the junction type whose variables GetGSCVarMaxIndex (Optimization_Mod.27.vb)
+            ' and IsValidVariableForApp (Optimization_Mod.9.vb) number the same way; the names in the
+            ' comments are the kinds these cases named, which no junction of this program has.
+            Case JunctionTypeEnum.None ' AdverseSourceSink: a pipe, which callers pass as 0; variables 0 to 3
                 Select Case VarIndex
                     Case 0
                         GetGSCVarText = "Design Factor"
@@ -312,14 +315,14 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.ValveControl
+            Case JunctionTypeEnum.CONTROL_VALVE ' ValveControl: variable 0 only
                 If VarIndex = 0 Then
                     GetGSCVarText = "Control Setpoint"
                 Else
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.HydraulicSource
+            Case JunctionTypeEnum.FLOW_KNOWN ' HydraulicSource: variables 0 to 2, 0 and 2 offered
                 If VarIndex = 0 Then
                     GetGSCVarText = "Flow"
                 ElseIf VarIndex = 1 Then
@@ -339,7 +342,7 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.HeatExchangerCounterflow
+            Case JunctionTypeEnum.HEAT_EXCH ' HeatExchangerCounterflow: variables 0 to 8
                 If VarIndex = 0 Then
                     GetGSCVarText = "Loss Factor"
                 ElseIf VarIndex = 1 Then
@@ -377,7 +380,7 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.CompressibleSourceSink
+            Case JunctionTypeEnum.PRESSURE_KNOWN ' CompressibleSourceSink: variables 0 to 2, 0 and 2 offered
                 If VarIndex = 0 Then
                     GetGSCVarText = "Pressure"
                 ElseIf VarIndex = 1 Then
@@ -388,7 +391,7 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.PumpControl
+            Case JunctionTypeEnum.PUMP ' PumpControl: variables 0 to 5, all but 4 offered
                 If VarIndex = 0 Then
                     GetGSCVarText = "Speed"
                 ElseIf VarIndex = 1 Then
@@ -405,7 +408,7 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.Swing
+            Case JunctionTypeEnum.CHECK_VALVE ' Swing (a swing check valve): variables 0 and 1
                 If VarIndex = 0 Then
                     GetGSCVarText = "Loss Value"
                 ElseIf VarIndex = 1 Then
@@ -425,7 +428,7 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.TeeCheckValve
+            Case JunctionTypeEnum.SCREEN_LOSS ' TeeCheckValve: variables 0 to 2, the one such list left
                 If VarIndex = 0 Then
                     GetGSCVarText = "Open Area"
                 ElseIf VarIndex = 1 Then
@@ -436,7 +439,7 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.ExitLossTank
+            Case JunctionTypeEnum.SPRAY ' ExitLossTank: variables 0 to 5 from spray area, 0, 3 and 5 offered
                 If VarIndex = 0 Then
                     GetGSCVarText = "Spray Area"
                 ElseIf VarIndex = 1 Then
@@ -460,7 +463,7 @@ Exit_Line:
                     WriteLog()
                 End If
 
-            Case JunctionTypeEnum.Control
+            Case JunctionTypeEnum.VALVE ' Control: variables 0 to 3, 0, 2 and 3 offered
                 If VarIndex = 0 Then
                     GetGSCVarText = "Loss Value"
                 ElseIf VarIndex = 1 Then

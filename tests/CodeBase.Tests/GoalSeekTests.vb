@@ -1,0 +1,96 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Goal Seek and Control (issue 47) from behind the licence check, on the one-pipe air model of
+''' SteadyRunTests (J1 100 psia -> P1 1000 ft, 4 in -> J2 90 psia): Analysis > Goal Seek &amp; Control
+''' > Use, the variable and goal entered in Analysis Setup's GSC sections, then Analysis > Run. The
+''' GSC module's check-out is licence machinery: the test sets its flag itself, as the run tests
+''' set XTSEnabled.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class GoalSeekTests
+
+    Private OldGSC As Boolean
+
+    <SetUp>
+    Public Sub OnePipeAirModelWithGoalSeek()
+        Dim Api = NewAirModel()
+        OldGSC = GSCEnabled
+        GSCEnabled = True
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        Dim Log = RunWithDialogs(Sub() FORMMenus.tb_Analysis_GSC_USE.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(FORMMDI.gscAccess, [Is].EqualTo(gscAccessEnum.gscAccessUse))
+    End Sub
+
+    <TearDown>
+    Public Sub NewModel()
+        NewModelClearingOutput()
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessIgnore
+        GSCEnabled = OldGSC
+    End Sub
+
+    ' Analysis > Analysis Setup, the section whose header reads Header, the job done in its panel,
+    ' then OK.
+    Private Shared Function InSection(Of T As UserControl)(ByVal Header As String, ByVal Job As Action(Of T)) As DialogLog
+        Return RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
+            Function(F As Form)
+                If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                ' The Goal Seek and Control group opens, then its section.
+                For Each Title In {"Goal Seek and Control", Header}
+                    Dim Label As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith(Title))
+                    GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Label, {EventArgs.Empty})
+                Next
+                Job(F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of T)().First())
+                CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                Return True
+            End Function)
+    End Function
+
+    ' Issue 47 (3): a new variable on the assigned-pressure junction J1 reads its pressure, and its
+    ' parameter list offers pressure and temperature.
+    <Test>
+    Public Sub NewVariableOnAssignedPressureReadsPressure()
+        Dim Cell As String = Nothing
+        Dim Offered As String() = Nothing
+        Dim Log = InSection(Of AS_GSCVariablesUC)("Variables",
+            Sub(UC)
+                UC.BTN_NewVariable.PerformClick()
+                ' Column 5: the parameter; its editor is the drop-down list of the parameters.
+                Cell = UC.GRD_Variables.TextMatrix(1, 5)
+                Assert.That(UC.GRD_Variables.StartEditing(1, 5), [Is].True)
+                Offered = UC.CMB_VariableEditor.Items.Cast(Of String)().ToArray()
+                UC.GRD_Variables.FinishEditing(True)
+            End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Cell, [Is].EqualTo("Pressure"))
+        Assert.That(Offered, [Is].EqualTo({"Pressure", "Temperature"}))
+    End Sub
+
+    ' Issue 47 (1, 2): with J1's pressure the variable and P1's mass flow = 2 lbm/s the goal, Run
+    ' ends through the program's own error path: the optimiser answers that it could not run, the
+    ' progress window shows the program's message and closes, and no exception is left.
+    <Test>
+    Public Sub GoalSeekRunEndsWithTheProgramsOptimiserMessage()
+        Dim Log = InSection(Of AS_GSCVariablesUC)("Variables", Sub(UC) UC.BTN_NewVariable.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Log = InSection(Of AS_GSCGoalsUC)("Goals",
+            Sub(UC)
+                UC.BTN_NewGoal.PerformClick()
+                UC.GRD_Goals.TextMatrix(1, 6) = "2"
+                UC.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
+            End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That({GSCManager.NumAppliedUniqueVariables(True), GSCManager.NumAppliedGoals(True)}, [Is].EqualTo({1, 1}))
+        LastProgress = Nothing
+        Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "GoalSeek" & Guid.NewGuid().ToString("N") & ".aro")
+        Log = RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(LastProgress, Does.StartWith("Convergence Failed: ").And.EndWith(" | Error running the continuous sizing problem in WK dimension. Contact support for assistance."))
+        Assert.That(FORMSolutionProgress Is Nothing OrElse Not FORMSolutionProgress.Visible)
+        Assert.That(FORMMDI.Enabled, [Is].True, "the main window answers again")
+    End Sub
+
+End Class
