@@ -4570,9 +4570,9 @@ Public Enum optimizeEnum
     optimizeOff
     OptimizeCost
     OptimizeBoth
-    PipeDifferentLengthsEndsConstantSameMatChapSize
-    PipeDifferentChapMatSizeBasedOnPipeLink
-    optimizeREQUIRED
+    PipeDifferentLengthsEndsConstantSameMatChapSize = 5 ' Pipe_Cls.2.vb:255 '5: a sized pipe (optlevelDiscrete, as SizingCostAssignments_UC sets it)
+    PipeDifferentChapMatSizeBasedOnPipeLink = 1 ' Pipe_Cls.2.vb:257 '1: a dependent pipe (optlevelDependentDesignCase)
+    optimizeREQUIRED = 5 ' the number it had
 End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
