@@ -4573,9 +4573,9 @@ Public Enum optimizeEnum
     optimizeOff
     OptimizeCost
     OptimizeBoth
-    PipeDifferentLengthsEndsConstantSameMatChapSize
-    PipeDifferentChapMatSizeBasedOnPipeLink
-    optimizeREQUIRED
+    PipeDifferentLengthsEndsConstantSameMatChapSize = 5 ' Pipe_Cls.2.vb:255 '5: a sized pipe (optlevelDiscrete, as SizingCostAssignments_UC sets it)
+    PipeDifferentChapMatSizeBasedOnPipeLink = 1 ' Pipe_Cls.2.vb:257 '1: a dependent pipe (optlevelDependentDesignCase)
+    optimizeREQUIRED = 5 ' the number it had
 End Enum
 
 ''' <summary>Used in ModelDiagnostics_Form.vb.</summary>
@@ -5868,7 +5868,7 @@ End Enum
 
 ''' <summary>Used in SolveMod.76.vb.</summary>
 Public Enum OptCtrlEnum
-    IndexOptDebug
+    IndexOptDebug = Optimization_Mod.DOTCtrlEnum.DOTCtrlOPTDEBUG ' DOTCtrlData(19), "Print Text Debug File" (Optimization_Mod.31.vb)
 End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
