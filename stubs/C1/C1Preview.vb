@@ -520,7 +520,17 @@ Namespace C1.Win.C1Preview
                     Dim doc = _pane.Document
                     If doc Is Nothing Then Return
                     Using dlg As New PrintDialog With {.Document = doc, .UseEXDialog = True}
-                        If dlg.ShowDialog(FindForm()) = DialogResult.OK Then doc.Print()
+                        If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
+                            ' The pane leaves its preview controller on the document, and printing into that one would
+                            ' also dispose the page pictures the pane paints: the print goes to the printer.
+                            Dim previewController = doc.PrintController
+                            Try
+                                doc.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
+                                doc.Print()
+                            Finally
+                                doc.PrintController = previewController
+                            End Try
+                        End If
                     End Using
                 End Sub)
             Act(f.PageSetup, C1PreviewActionFlags.PageSetup,

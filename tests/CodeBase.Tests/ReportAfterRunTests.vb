@@ -52,4 +52,73 @@ Public Class ReportAfterRunTests
         Assert.That(Double.Parse(Found.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), [Is].EqualTo(1.915).Within(0.05)) ' shown to two digits
     End Sub
 
+    ''' <summary>
+    ''' Clicks a File menu item that opens the print preview of the active window and, once the
+    ''' preview lists its pages, runs InPreview on it (a click that opens a modal window goes through
+    ''' AnswerNested), then closes it. Answer takes the other windows. An error the program does not
+    ''' catch while a window handles its messages is the job's failure (with no handler, Mono ends
+    ''' the program's message loops and disposes every window).
+    ''' </summary>
+    Private Shared Sub InPrintPreview(ByVal MenuItem As DevExpress.XtraBars.BarItem, ByVal InPreview As Action(Of Print_Form), ByVal Answer As Func(Of Form, Boolean))
+        Dim Uncaught As Exception = Nothing
+        Dim OnError As Threading.ThreadExceptionEventHandler = Sub(o, e) If Uncaught Is Nothing Then Uncaught = e.Exception
+        AddHandler Application.ThreadException, OnError
+        Try
+            Dim Log = RunWithDialogs(Sub() MenuItem.PerformClick(),
+                Function(F As Form) As Boolean
+                    Dim Preview = TryCast(F, Print_Form)
+                    If Preview Is Nothing Then Return Answer(F)
+                    Dim Wait As New Timer With {.Interval = 200}
+                    AddHandler Wait.Tick,
+                        Sub()
+                            If Preview.C1PrintPreviewControl1.PreviewThumbnailView.Items.Count = 0 Then Exit Sub
+                            Wait.Dispose()
+                            InPreview(Preview)
+                            Preview.Close()
+                        End Sub
+                    Wait.Start()
+                    Return True
+                End Function)
+            If Log.Failure Is Nothing Then Log.Failure = Uncaught
+            Assert.That(Log.Failure, [Is].Null, String.Join(vbLf, Log.Messages))
+            Assert.That(Application.OpenForms.OfType(Of Print_Form).Count, [Is].EqualTo(0), "a print window left behind")
+        Finally
+            RemoveHandler Application.ThreadException, OnError
+        End Try
+    End Sub
+
+    ' File > Print of the workspace after a run, the preview's Print, OK in the print window: the
+    ' PDF printer completes the job (its PDF appears in ~/PDF) and the program goes on.
+    <Test>
+    Public Sub PrintReachesThePrinter()
+        RunOnePipeAirModel()
+        FORMMDI.SetActiveForm(FORMWorkspace)
+        Dim Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim Before As String() = If(Directory.Exists(Folder), Directory.GetFiles(Folder), New String() {})
+        Dim PrintWindowAnswered As Boolean = False
+        InPrintPreview(FORMMDI.tb_File_print,
+            Sub(P) AnswerNested(Sub() P.C1PrintPreviewControl1.ToolBars.File.Print.PerformClick()),
+            Function(F As Form) As Boolean
+                If F.GetType().Name <> "DialogForm" OrElse F.Text <> "Print" Then Return False
+                PrintWindowAnswered = True
+                CType(F.AcceptButton, Button).PerformClick()
+                Return True
+            End Function)
+        Assert.That(PrintWindowAnswered, [Is].True)
+        ' The printer writes the file once it has the job.
+        Dim NewPdf As String = Nothing
+        For Wait As Integer = 1 To 100
+            If Directory.Exists(Folder) Then NewPdf = Directory.GetFiles(Folder).Except(Before).FirstOrDefault()
+            If NewPdf IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
+        Assert.That(NewPdf, [Is].Not.Null, "no PDF from the printer in " & Folder)
+        Try
+            Threading.Thread.Sleep(500)
+            Assert.That(System.Text.Encoding.ASCII.GetString(File.ReadAllBytes(NewPdf), 0, 4), [Is].EqualTo("%PDF"))
+        Finally
+            File.Delete(NewPdf)
+        End Try
+    End Sub
+
 End Class
