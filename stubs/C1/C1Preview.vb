@@ -1,6 +1,7 @@
 ' Stand-in for the ComponentOne print preview (namespace C1.Win.C1Preview): a preview control with
 ' tool bars, a side panel and a preview pane built on the Windows Forms PrintPreviewControl, and
-' (namespace C1.C1Preview.Export) a PDF exporter that writes the pages of a PrintDocument.
+' (namespace C1.C1Preview.Export) a PDF exporter that writes the pages of a PrintDocument. The
+' control's Save button writes the document as PDF or the page shown as a JPEG picture.
 
 Imports System.ComponentModel
 Imports System.Drawing.Printing
@@ -547,8 +548,11 @@ Namespace C1.Win.C1Preview
                     Dim doc = _pane.Document
                     If doc Is Nothing Then Return
                     ' The save window starts in the current folder.
-                    Using dlg As New SaveFileDialog With {.Filter = "PDF (*.pdf)|*.pdf", .DefaultExt = "pdf", .InitialDirectory = Environment.CurrentDirectory}
-                        If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
+                    Using dlg As New SaveFileDialog With {.Filter = "PDF (*.pdf)|*.pdf|JPEG (*.jpg)|*.jpg", .DefaultExt = "pdf", .InitialDirectory = Environment.CurrentDirectory}
+                        If dlg.ShowDialog(FindForm()) <> DialogResult.OK Then Return
+                        If dlg.FilterIndex = 2 Then
+                            SavePagePicture(doc, dlg.FileName)
+                        Else
                             ' The file name is chosen above, and no PDF viewer is opened after.
                             Dim pdf As New Global.C1.C1Preview.Export.PdfExporter With {.Document = doc, .ShowOptions = False, .Preview = False}
                             pdf.Export(dlg.FileName)
@@ -599,6 +603,21 @@ Namespace C1.Win.C1Preview
             AddHandler t.Find.Click, Sub(s, e) _search.Visible = Not _search.Visible
             AddHandler t.Hand.Click, Sub(s, e) SetTool(t.Hand, t.SelectText)
             AddHandler t.SelectText.Click, Sub(s, e) SetTool(t.SelectText, t.Hand)
+        End Sub
+
+        ''' <summary>Writes the page the pane shows as a JPEG picture, printed as the pane prints its pages.</summary>
+        Private Sub SavePagePicture(doc As PrintDocument, fileName As String)
+            Dim pages As New PreviewPrintController
+            Dim previewController = doc.PrintController
+            Try
+                doc.PrintController = pages
+                doc.Print()
+            Finally
+                doc.PrintController = previewController
+            End Try
+            Dim infos = pages.GetPreviewPageInfo()
+            If infos.Length = 0 Then Return
+            infos(Math.Min(_pane.StartPage, infos.Length - 1)).Image.Save(fileName, Imaging.ImageFormat.Jpeg)
         End Sub
 
         Private Sub SetTool(active As ToolStripButton, other As ToolStripButton)

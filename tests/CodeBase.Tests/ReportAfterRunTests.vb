@@ -121,4 +121,40 @@ Public Class ReportAfterRunTests
         End Try
     End Sub
 
+    ' File > Export Picture after a run: the preview's Save File, JPEG chosen as the type, writes
+    ' the workspace's page as a JPEG picture.
+    <Test>
+    Public Sub ExportPictureWritesAJpeg()
+        RunOnePipeAirModel()
+        FORMMDI.SetActiveForm(FORMWorkspace)
+        Dim JpegPath As String = Path.Combine(Path.GetTempPath(), "picture-test-" & Guid.NewGuid().ToString("N") & ".jpg")
+        Try
+            InPrintPreview(FORMMDI.tb_File_ExportPicture,
+                Sub(P) AnswerNested(Sub() P.C1PrintPreviewControl1.ToolBars.File.Save.PerformClick()),
+                Function(F As Form) As Boolean
+                    If F.GetType().Name <> "DialogForm" Then Return False
+                    ' The type list's second entry, JPEG.
+                    Dim Owner = CType(F.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F), FileDialog)
+                    CType(GetType(FileDialog).GetField("fileTypeComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Owner), ComboBox).SelectedIndex = 1
+                    AnswerFileDialog(F, JpegPath)
+                    Return True
+                End Function)
+            Assert.That(File.Exists(JpegPath), [Is].True)
+            Dim Bytes As Byte() = File.ReadAllBytes(JpegPath)
+            Assert.That({Bytes(0), Bytes(1)}, [Is].EqualTo(New Byte() {&HFF, &HD8}))
+            Using Picture As New Drawing.Bitmap(JpegPath)
+                ' Not a blank page: the diagram is drawn on it.
+                Dim Dark As Integer = 0
+                For X As Integer = 0 To Picture.Width - 1 Step 2
+                    For Y As Integer = 0 To Picture.Height - 1 Step 2
+                        If Picture.GetPixel(X, Y).GetBrightness() < 0.5 Then Dark += 1
+                    Next
+                Next
+                Assert.That(Dark, [Is].GreaterThan(50))
+            End Using
+        Finally
+            File.Delete(JpegPath)
+        End Try
+    End Sub
+
 End Class
