@@ -3582,7 +3582,7 @@ End Enum
 Public Enum eDisplayType
     Input
     ComputedXTS
-    Output = 1 ' the control window's slot in VisualOutput's 0..2 arrays, as InputAndOutput 1 (its Load) and VRModeEnum.ModeSteadyOutput 1: TransferSelected... files steady rows at 1, transient at 2
+    Output = 1 ' the steady-output slot of VisualOutput's 0..2 arrays, as the control window's Load (InputAndOutput 1) and VRModeEnum.ModeSteadyOutput 1; Transient follows at 2
     Transient
 End Enum
 
