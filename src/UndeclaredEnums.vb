@@ -3582,7 +3582,7 @@ End Enum
 Public Enum eDisplayType
     Input
     ComputedXTS
-    Output
+    Output = 1 ' the steady-output slot of VisualOutput's 0..2 arrays, as the control window's Load (InputAndOutput 1) and VRModeEnum.ModeSteadyOutput 1; Transient follows at 2
     Transient
 End Enum
 

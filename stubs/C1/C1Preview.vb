@@ -1,6 +1,7 @@
 ' Stand-in for the ComponentOne print preview (namespace C1.Win.C1Preview): a preview control with
 ' tool bars, a side panel and a preview pane built on the Windows Forms PrintPreviewControl, and
-' (namespace C1.C1Preview.Export) a PDF exporter that writes the pages of a PrintDocument.
+' (namespace C1.C1Preview.Export) a PDF exporter that writes the pages of a PrintDocument. The
+' control's Save button writes the document as PDF or the page shown as a JPEG picture.
 
 Imports System.ComponentModel
 Imports System.Drawing.Printing
@@ -520,7 +521,17 @@ Namespace C1.Win.C1Preview
                     Dim doc = _pane.Document
                     If doc Is Nothing Then Return
                     Using dlg As New PrintDialog With {.Document = doc, .UseEXDialog = True}
-                        If dlg.ShowDialog(FindForm()) = DialogResult.OK Then doc.Print()
+                        If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
+                            ' The pane leaves its preview controller on the document, and printing into that one would
+                            ' also dispose the page pictures the pane paints: the print goes to the printer.
+                            Dim previewController = doc.PrintController
+                            Try
+                                doc.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
+                                doc.Print()
+                            Finally
+                                doc.PrintController = previewController
+                            End Try
+                        End If
                     End Using
                 End Sub)
             Act(f.PageSetup, C1PreviewActionFlags.PageSetup,
@@ -537,8 +548,11 @@ Namespace C1.Win.C1Preview
                     Dim doc = _pane.Document
                     If doc Is Nothing Then Return
                     ' The save window starts in the current folder.
-                    Using dlg As New SaveFileDialog With {.Filter = "PDF (*.pdf)|*.pdf", .DefaultExt = "pdf", .InitialDirectory = Environment.CurrentDirectory}
-                        If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
+                    Using dlg As New SaveFileDialog With {.Filter = "PDF (*.pdf)|*.pdf|JPEG (*.jpg)|*.jpg", .DefaultExt = "pdf", .InitialDirectory = Environment.CurrentDirectory}
+                        If dlg.ShowDialog(FindForm()) <> DialogResult.OK Then Return
+                        If dlg.FilterIndex = 2 Then
+                            SavePagePicture(doc, dlg.FileName)
+                        Else
                             ' The file name is chosen above, and no PDF viewer is opened after.
                             Dim pdf As New Global.C1.C1Preview.Export.PdfExporter With {.Document = doc, .ShowOptions = False, .Preview = False}
                             pdf.Export(dlg.FileName)
@@ -589,6 +603,21 @@ Namespace C1.Win.C1Preview
             AddHandler t.Find.Click, Sub(s, e) _search.Visible = Not _search.Visible
             AddHandler t.Hand.Click, Sub(s, e) SetTool(t.Hand, t.SelectText)
             AddHandler t.SelectText.Click, Sub(s, e) SetTool(t.SelectText, t.Hand)
+        End Sub
+
+        ''' <summary>Writes the page the pane shows as a JPEG picture, printed as the pane prints its pages.</summary>
+        Private Sub SavePagePicture(doc As PrintDocument, fileName As String)
+            Dim pages As New PreviewPrintController
+            Dim previewController = doc.PrintController
+            Try
+                doc.PrintController = pages
+                doc.Print()
+            Finally
+                doc.PrintController = previewController
+            End Try
+            Dim infos = pages.GetPreviewPageInfo()
+            If infos.Length = 0 Then Return
+            infos(Math.Min(_pane.StartPage, infos.Length - 1)).Image.Save(fileName, Imaging.ImageFormat.Jpeg)
         End Sub
 
         Private Sub SetTool(active As ToolStripButton, other As ToolStripButton)
