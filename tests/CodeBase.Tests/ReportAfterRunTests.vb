@@ -93,7 +93,9 @@ Public Class ReportAfterRunTests
     Public Sub PrintReachesThePrinter()
         RunOnePipeAirModel()
         FORMMDI.SetActiveForm(FORMWorkspace)
-        Dim Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        ' cups-pdf writes to the printing user's home as the user database has it, whatever HOME says.
+        Dim Home As String = File.ReadAllLines("/etc/passwd").Select(Function(L) L.Split(":"c)).Where(Function(P) P.Length > 5 AndAlso P(0) = Environment.UserName).Select(Function(P) P(5)).FirstOrDefault()
+        Dim Folder As String = Path.Combine(If(Home, Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)), "PDF")
         Dim Before As String() = If(Directory.Exists(Folder), Directory.GetFiles(Folder), New String() {})
         Dim PrintWindowAnswered As Boolean = False
         InPrintPreview(FORMMDI.tb_File_print,
