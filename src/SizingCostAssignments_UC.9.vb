@@ -855,7 +855,7 @@ RETRY:
     ''' </summary>
     Private Function RowsAreSelected() As Boolean
         For i As Integer = 1 To GRD_SizeCostAssignments.Rows - 1
-            If GRD_SizeCostAssignments.IsSelected(i) Then Return True
+            If GridSelectionArray(i) Then Return True
         Next
         Return False
     End Function
