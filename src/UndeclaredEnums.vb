@@ -2932,7 +2932,7 @@ Public Enum OptimizeLevelEnum
     OLReportOnly = 2
     OLDiscrete = 5
     OLContinious = 4
-    SizeDiscrete = 5
+    SizeDiscrete = 4 ' sizing from candidate sets' discrete sizes, levels 4 and 5: GetClosestDiscretePipe and CheckForPipeCosts read the sizes' unique pipes from level 4 up; WriteOptDebug's size table is level 5 within it
 End Enum
 
 ''' <summary>Used in Pump.17.vb.</summary>
