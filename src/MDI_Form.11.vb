@@ -212,7 +212,7 @@ Partial Friend Class MDI_Form
 
             If GeneralDebugFlag = gendebugEnum.gendebugModelRun Then WriteDebugLineToFile("Starting to run model")
 
-            StartSolver()
+            StartSolverOrStudy()
         Else
             Dim ChecklistObject As New AnalysisSetup.DataComplete
             ChecklistObject.UpdateChecklistStatus()
@@ -240,12 +240,29 @@ Partial Friend Class MDI_Form
                 ' Before solving, the checklist and run buttons are switched to their ready icons.
                 FORMMDIControls.rbCheckList.ImageOptions.Image = My.Resources.aft16_Button_Green_Circular
                 FORMMenus.tb_Common_Run.Image = My.Resources.Run16
-                StartSolver()
+                StartSolverOrStudy()
             End If
         End If
 
     End Sub
 	
+	''' <summary>
+	''' With the Run command set to the selected parametric study (RunParametric) and the study defined,
+	''' the study's progress window runs it (its Load calls RunForm) and stays, modal, until its Close
+	''' button is enabled at the end; each of the study's runs comes back here through the API as a single run.
+	''' </summary>
+	Private Sub StartSolverOrStudy()
+		With SolutionUtilitiesData.ParametricStudyManager
+			If .RunParametric AndAlso .IsDefined() AndAlso Not .SelectedStudy.IsRunning Then
+				Using Progress As New ParametricProgress_Form
+					Progress.ShowDialog(Me)
+				End Using
+			Else
+				StartSolver()
+			End If
+		End With
+	End Sub
+
 	Friend Sub MNU_AnalysisLoadCheckpoint()
 	End Sub
 	

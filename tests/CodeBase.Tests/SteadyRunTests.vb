@@ -20,10 +20,15 @@ Friend Module SolverStart
     ''' accept; the program's checks are unchanged, and "no protection" is put back in Finally.
     ''' </summary>
     Friend Function RunModelBehindLicenceCheck() As Boolean
+        Return BehindLicenceCheck(AddressOf RunModel)
+    End Function
+
+    ''' <summary>A job whose runs check the licence where no test can step past, in that same state.</summary>
+    Friend Function BehindLicenceCheck(Of T)(ByVal Job As Func(Of T)) As T
         Dim OldMode = ProtectionMode
         ProtectionMode = protectmodeEnum.protectmodeExempt
         Try
-            Return RunModel()
+            Return Job()
         Finally
             ProtectionMode = OldMode
         End Try
