@@ -167,7 +167,7 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in Pipe_Cls.4.vb.</summary>
     Public Enum eViscDataType
-        NSL
+        NSL = 6 ' ViscosityModel.chb of the NSL scale data, as ViscosityDataChoiceEnum.NSL (SolveMod.79.vb:201 compares 6)
     End Enum
     ''' <summary>Used in SolveMod.85.VB.</summary>
     Public Enum ExitType

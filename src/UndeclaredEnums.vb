@@ -6703,7 +6703,7 @@ End Enum
 
 ''' <summary>Used in Pipe_Cls.9.vb.</summary>
 Public Enum ViscosityDataChoiceEnum
-    NSL
+    NSL = 6 ' the viscosity model number (ViscosityModel.chb) whose fluid NSL scale data the solver sets up: SolveMod.79.vb:201 compares 6 before the same call
 End Enum
 
 ''' <summary>Used in Pump.10.vb.</summary>

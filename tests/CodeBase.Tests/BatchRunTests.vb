@@ -1,0 +1,107 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' File > Batch Run of saved models that are ready to run: the batch window runs each model,
+''' saves it with its results and shows the batch status.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class BatchRunTests
+
+    Private ReadOnly Files As New List(Of String)
+
+    ''' <summary>
+    ''' An air model J1 to J2 through P1 (4 in), run, saved (File > Save) and closed; its file, its
+    ''' output file and its mass flow.
+    ''' </summary>
+    Private Function SavedModel(ByVal InPsia As String, ByVal OutPsia As String, ByVal Feet As String, ByRef OutFile As String, ByRef MassFlow As Double) As String
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, InPsia)
+        AddAssignedPressure(Api, 2, 500, 200, OutPsia)
+        AddPipe(Api, 1, 1, 2, Feet)
+        RunToCompletion("BatchRun")
+        MassFlow = OutputValue(Api.AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"))
+        Dim Save = RunWithDialogs(Sub() FORMMDI.tb_File_save.PerformClick())
+        Assert.That(Save.Failure, [Is].Null)
+        Assert.That(Save.Messages, [Is].Empty)
+        Dim ModelPath As String = ProjectPathName
+        OutFile = ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath
+        Files.Add(OutFile)
+        Files.AddRange(IO.Directory.GetFiles(IO.Path.GetDirectoryName(ModelPath), IO.Path.GetFileNameWithoutExtension(ModelPath) & ".*"))
+        NewModelClearingOutput()
+        Return ModelPath
+    End Function
+
+    ''' <summary>Answers a file window with a path.</summary>
+    Private Shared Function AnswerFile(ByVal FilePath As String) As Func(Of Form, Boolean)
+        Return Function(F As Form) As Boolean
+                   If F.GetType().Name <> "DialogForm" Then Return False
+                   AnswerFileDialog(F, FilePath)
+                   Return True
+               End Function
+    End Function
+
+    <TearDown>
+    Public Sub NewModelRemovingFiles()
+        NewModelClearingOutput()
+        For Each FilePath In Files.Distinct()
+            If IO.File.Exists(FilePath) Then IO.File.Delete(FilePath)
+        Next
+        Files.Clear()
+    End Sub
+
+    ' Two saved models (their output files removed) added to the batch list and started: both run,
+    ' the batch status reports no errors, batch mode ends, and each model opens again with its
+    ' run's results, its output file written anew.
+    <Test>
+    Public Sub BatchRunsEachSavedModel()
+        Dim OutFiles(1) As String
+        Dim Flows(1) As Double
+        Dim Models = {SavedModel("100", "90", "1000", OutFiles(0), Flows(0)), SavedModel("150", "100", "300", OutFiles(1), Flows(1))}
+        For Each OutFile In OutFiles
+            IO.File.Delete(OutFile)
+        Next
+        Dim Status As New List(Of String)
+        ' The batch's runs check the licence inside RunBatch, where no test can step past the check.
+        Dim Log = RunWithDialogs(
+            Sub() BehindLicenceCheck(Function()
+                                         FORMMDI.tb_File_startBatchRun.PerformClick()
+                                         Return True
+                                     End Function),
+            Function(F As Form)
+                Dim Batch = TryCast(F, BatchManager_Form)
+                If Batch Is Nothing Then Return False
+                For Each ModelPath In Models
+                    Dim Add = RunWithDialogs(Sub() Batch.BTN_Add.PerformClick(), AnswerFile(ModelPath))
+                    Assert.That(Add.Failure, [Is].Null)
+                Next
+                Dim Run = RunWithDialogs(Sub() Batch.BTN_Start.PerformClick(),
+                                         Function(D As Form)
+                                             Dim Info = TryCast(D, General_Info_Form)
+                                             If Info Is Nothing Then Return False
+                                             Status.AddRange(Info.LST_Info.Items.Cast(Of Object).Select(Function(Item) Item.ToString()))
+                                             Info.BTN_Close.PerformClick()
+                                             Return True
+                                         End Function)
+                Assert.That(Run.Failure, [Is].Null)
+                Assert.That(Run.Messages, [Is].Empty)
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Status.Where(Function(Line) Line.Trim() <> ""),
+                    [Is].EqualTo({Models(0), "  - Run Completed Successfully", "  - Scenario had 0 Warnings and 0 Design Alerts",
+                                  Models(1), "  - Run Completed Successfully", "  - Scenario had 0 Warnings and 0 Design Alerts",
+                                  "All batch runs completed without errors!"}))
+        Assert.That(BatchMode, [Is].False)
+        For m As Integer = 0 To 1
+            Assert.That(IO.File.Exists(OutFiles(m)), OutFiles(m))
+            Dim Open = RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(), AnswerFile(Models(m)))
+            Assert.That(Open.Failure, [Is].Null)
+            Assert.That(Open.Messages, [Is].Empty)
+            Dim Flow = OutputValue(New AFTAPI.AFTAPIService().AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"))
+            Assert.That(Flow, [Is].EqualTo(Flows(m)).Within(0.5).Percent, Models(m))
+        Next
+        Assert.That(Flows(0), [Is].EqualTo(2.59).Within(0.5).Percent)
+    End Sub
+
+End Class
