@@ -43,6 +43,12 @@ Public Class BatchRunTests
     <TearDown>
     Public Sub NewModelRemovingFiles()
         NewModelClearingOutput()
+        ' A batch leaves Graph Results' data panel loaded with the last batch model's lists (each
+        ' ClearModelObjects in batch mode reloads it, through ClearGraphs, from the output being
+        ' cleared), and nothing but the start or Tools > Options' OK (FORMGraphData.Init) loads it
+        ' again for a later model, whose graph page then lacks its own lists (a transient model's
+        ' XTS types). Later fixtures start with the panel as the start leaves it.
+        FORMGraphData.Init()
         For Each FilePath In Files.Distinct()
             If IO.File.Exists(FilePath) Then IO.File.Delete(FilePath)
         Next
