@@ -290,10 +290,8 @@ Partial Friend Class MDI_Form
         If SolutionUtilitiesData Is Nothing OrElse SolutionUtilitiesData.ParametricStudyManager Is Nothing OrElse SolutionUtilitiesData.ParametricStudyManager.SelectedStudy Is Nothing Then
             Process.Start(BuildFilePath("ParametricDataViewer.exe", 1))
         Else
-            ' For a selected study named "Pump" with index 2, this gives "Pump_2.Parametric" under
-            ' the SOLUTION_PARAMETRIC folder.
-            Dim fileName = SolutionUtilitiesData.ParametricStudyManager.SelectedStudy.Name & "_" & SolutionUtilitiesData.ParametricStudyManager.SelectedStudyIndex.ToString() & ".Parametric"
-            Dim filePath = BuildFilePath(fileName, PathEnum.SOLUTION_PARAMETRIC)
+            ' The selected study's results file, named and placed as the study's run writes it.
+            Dim filePath = SolutionUtilitiesData.ParametricStudyManager.GetParametricPathForSelectedStudy()
             ' If no study is selected or its file is missing, the viewer opens with no file
             ' argument.
             If Not String.IsNullOrWhiteSpace(filePath) AndAlso System.IO.File.Exists(filePath) Then
