@@ -184,7 +184,7 @@ PROC_ERR:
     Private Function DataOnCloseOK() As Integer
         If EXE_Mode Then On Error GoTo PROC_ERR
 
-        ' -1 means keep the form open; 0 is returned only when no check set Cancel.
+        ' -1 means the data passed; 0 (as in the other junction windows) keeps the form open when a check set Cancel.
         Dim FuncRtn As Integer = -1
         Dim Cancel As Boolean
 
@@ -237,7 +237,7 @@ PROC_ERR:
             Cancel = True
         End If
 
-        If Not Cancel Then
+        If Cancel Then
             FuncRtn = 0
         End If
 

@@ -67,8 +67,11 @@ Partial Friend Class Bend
     Private Const OPTIMIZE_COST_USED As Integer = 3
     Private Const OPTIMIZE_TOTAL_FLAG As Integer = 5
 
-    ''' <summary>No (transient) special condition.</summary>
-    Private Const SPCL_COND_NONE As Integer = 0
+    ''' <summary>
+    ''' No (transient) special condition: -1, as the other junctions without special-condition
+    ''' options give (area change, tee, orifice, venturi, screen), so the window's close leaves it.
+    ''' </summary>
+    Private Const SPCL_COND_NONE As Integer = -1
 
     Private Const UNITS_AREA As Integer = GlobalDeclarations.AREA_UNITS
     Private Const UNITS_LENGTH As Integer = GlobalDeclarations.LENGTH_UNITS

@@ -687,15 +687,6 @@ Partial Class CheckValve_Form
         '
         'FRM_DeltaPressure
         '
-        Me.FRM_DeltaPressure.Controls.Add(Me.TXT_FD)
-        Me.FRM_DeltaPressure.Controls.Add(Me.TXT_FL)
-        Me.FRM_DeltaPressure.Controls.Add(Me.TXT_xt)
-        Me.FRM_DeltaPressure.Controls.Add(Me.CMB_IDUnits)
-        Me.FRM_DeltaPressure.Controls.Add(Me.TXT_ID)
-        Me.FRM_DeltaPressure.Controls.Add(Me.BTN_IDInfo)
-        Me.FRM_DeltaPressure.Controls.Add(Me.BTN_FDInfo)
-        Me.FRM_DeltaPressure.Controls.Add(Me.BTN_FLInfo)
-        Me.FRM_DeltaPressure.Controls.Add(Me.BTN_CVGuide)
         Me.FRM_DeltaPressure.Location = New System.Drawing.Point(8, 20)
         Me.FRM_DeltaPressure.Name = "FRM_DeltaPressure"
         Me.FRM_DeltaPressure.Size = New System.Drawing.Size(120, 263)
@@ -1370,51 +1361,51 @@ Partial Class CheckValve_Form
         '
         'LBL_FD
         '
-        Me.LBL_FD.Location = New System.Drawing.Point(2270, 220)
+        Me.LBL_FD.Location = New System.Drawing.Point(112, 22)
         Me.LBL_FD.Name = "LBL_FD"
-        Me.LBL_FD.Size = New System.Drawing.Size(150, 17)
+        Me.LBL_FD.Size = New System.Drawing.Size(60, 17)
         Me.LBL_FD.Text = "F&D:"
         '
         'LBL_FL
         '
-        Me.LBL_FL.Location = New System.Drawing.Point(2270, 241)
+        Me.LBL_FL.Location = New System.Drawing.Point(112, 46)
         Me.LBL_FL.Name = "LBL_FL"
-        Me.LBL_FL.Size = New System.Drawing.Size(150, 17)
+        Me.LBL_FL.Size = New System.Drawing.Size(60, 17)
         Me.LBL_FL.Text = "F&L:"
         '
         'LBL_xt
         '
-        Me.LBL_xt.Location = New System.Drawing.Point(2270, 262)
+        Me.LBL_xt.Location = New System.Drawing.Point(112, 70)
         Me.LBL_xt.Name = "LBL_xt"
-        Me.LBL_xt.Size = New System.Drawing.Size(150, 17)
+        Me.LBL_xt.Size = New System.Drawing.Size(60, 17)
         Me.LBL_xt.Text = "&xT:"
         '
         'LBL_ID
         '
-        Me.LBL_ID.Location = New System.Drawing.Point(2270, 283)
+        Me.LBL_ID.Location = New System.Drawing.Point(112, 119)
         Me.LBL_ID.Name = "LBL_ID"
-        Me.LBL_ID.Size = New System.Drawing.Size(150, 17)
+        Me.LBL_ID.Size = New System.Drawing.Size(60, 17)
         Me.LBL_ID.Text = "Valv&e ID:"
         '
         'LBL_IDOptional
         '
-        Me.LBL_IDOptional.Location = New System.Drawing.Point(2270, 304)
+        Me.LBL_IDOptional.Location = New System.Drawing.Point(176, 119)
         Me.LBL_IDOptional.Name = "LBL_IDOptional"
-        Me.LBL_IDOptional.Size = New System.Drawing.Size(150, 17)
+        Me.LBL_IDOptional.Size = New System.Drawing.Size(80, 17)
         Me.LBL_IDOptional.Text = "(Optional)"
         '
         'LBL_FDOptional
         '
-        Me.LBL_FDOptional.Location = New System.Drawing.Point(2270, 325)
+        Me.LBL_FDOptional.Location = New System.Drawing.Point(176, 22)
         Me.LBL_FDOptional.Name = "LBL_FDOptional"
-        Me.LBL_FDOptional.Size = New System.Drawing.Size(150, 17)
+        Me.LBL_FDOptional.Size = New System.Drawing.Size(80, 17)
         Me.LBL_FDOptional.Text = "(Optional)"
         '
         'LBL_FLOptional
         '
-        Me.LBL_FLOptional.Location = New System.Drawing.Point(2270, 346)
+        Me.LBL_FLOptional.Location = New System.Drawing.Point(176, 46)
         Me.LBL_FLOptional.Name = "LBL_FLOptional"
-        Me.LBL_FLOptional.Size = New System.Drawing.Size(150, 17)
+        Me.LBL_FLOptional.Size = New System.Drawing.Size(80, 17)
         Me.LBL_FLOptional.Text = "(Optional)"
         '
         'LBL_Loss
@@ -1430,6 +1421,22 @@ Partial Class CheckValve_Form
         Me._FRM_TabFolder_0.Controls.Add(Me.FRM_CloseVelocity)
         Me._FRM_TabFolder_0.Controls.Add(Me.FRM_RestrictedArea)
         Me._FRM_TabFolder_0.Controls.Add(Me.FRM_BaseAreaType)
+        Me._FRM_TabFolder_0.Controls.Add(Me.TXT_FD)
+        Me._FRM_TabFolder_0.Controls.Add(Me.TXT_FL)
+        Me._FRM_TabFolder_0.Controls.Add(Me.TXT_xt)
+        Me._FRM_TabFolder_0.Controls.Add(Me.CMB_IDUnits)
+        Me._FRM_TabFolder_0.Controls.Add(Me.TXT_ID)
+        Me._FRM_TabFolder_0.Controls.Add(Me.BTN_IDInfo)
+        Me._FRM_TabFolder_0.Controls.Add(Me.BTN_FDInfo)
+        Me._FRM_TabFolder_0.Controls.Add(Me.BTN_FLInfo)
+        Me._FRM_TabFolder_0.Controls.Add(Me.BTN_CVGuide)
+        Me._FRM_TabFolder_0.Controls.Add(Me.LBL_FD)
+        Me._FRM_TabFolder_0.Controls.Add(Me.LBL_FL)
+        Me._FRM_TabFolder_0.Controls.Add(Me.LBL_xt)
+        Me._FRM_TabFolder_0.Controls.Add(Me.LBL_ID)
+        Me._FRM_TabFolder_0.Controls.Add(Me.LBL_IDOptional)
+        Me._FRM_TabFolder_0.Controls.Add(Me.LBL_FDOptional)
+        Me._FRM_TabFolder_0.Controls.Add(Me.LBL_FLOptional)
         Me._FRM_TabFolder_0.Controls.Add(Me.TXT_Loss)
         Me._FRM_TabFolder_0.Controls.Add(Me.FRM_LossModel)
         Me._FRM_TabFolder_0.Controls.Add(Me.LBL_Loss)
@@ -2000,6 +2007,7 @@ Partial Class CheckValve_Form
         '
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(1000, 590)
+        Me.Text = "Check Valve Properties"
         Me.Controls.Add(Me.TAB_Specs)
         Me.Controls.Add(Me.LBL_ReadOnly)
         Me.Controls.Add(Me.LBL_JctNumber)
@@ -2026,13 +2034,6 @@ Partial Class CheckValve_Form
         Me.Controls.Add(Me.OPT_ValveOrientation_Horizontal)
         Me.Controls.Add(Me.OPT_SpecialCondition_Open)
         Me.Controls.Add(Me.LBL_MaxAxisValue)
-        Me.Controls.Add(Me.LBL_FD)
-        Me.Controls.Add(Me.LBL_FL)
-        Me.Controls.Add(Me.LBL_xt)
-        Me.Controls.Add(Me.LBL_ID)
-        Me.Controls.Add(Me.LBL_IDOptional)
-        Me.Controls.Add(Me.LBL_FDOptional)
-        Me.Controls.Add(Me.LBL_FLOptional)
         Me.Controls.Add(Me.FRM_TransientTab_OpeningTransient)
         Me.Controls.Add(Me.FRM_TransientTab_ClosingTransient)
         Me.Controls.Add(Me.CHK_AllowReopen)

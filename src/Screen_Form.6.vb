@@ -350,8 +350,8 @@ Partial Friend Class Screen_Form
 	End Sub
 	
 	Private Function DataOnCloseOK() As Integer
-		'This function checks the screen form data and if OK, returns a value of zero if successful, or an error code.  Exit
-		'with a value of zero, otherwise exit with any appropriate error value.  Returns as a function of DARW units (feet).
+		'This function checks the screen form data: it returns -1 when the data is OK and 0 when a check fails.
+		'Returns as a function of DARW units (feet).
 		
 		Dim ErrFlag As Boolean
 		
@@ -359,8 +359,8 @@ Partial Friend Class Screen_Form
 			On Error Resume Next
 		End If
 		
-		' Any error leaves -1. Zero is returned only when no check set ErrFlag and nothing blocked
-		' closing.
+		' -1 means the data passed; 0 (as in the other junction windows) is returned when a check set
+		' ErrFlag or something blocked closing.
 		DataOnCloseOK = -1
 		
 		CloseFormFlag = True
@@ -408,7 +408,7 @@ Partial Friend Class Screen_Form
 			ErrFlag = True
 		End If
 		
-		If ErrFlag = False Then
+		If ErrFlag = True Then
 			DataOnCloseOK = 0
 		End If
 	End Function

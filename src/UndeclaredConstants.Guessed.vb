@@ -139,7 +139,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const eventScenarioNodeInput As Integer = 4
     Friend Const operatorNoneDefined As Integer = 5
     Friend Const eventGlobalMultiCondition As Integer = 6
-    Friend Const pvControlValve As Integer = 7
+    Friend Const pvControlValve As Integer = JunctionTypeEnum.CONTROL_VALVE ' the control valve's own type, as the other junctions pass theirs to JunctionTypeText for their name
     Friend Const EGCurrentX As Integer = 8
     Friend Const EGCurrentY As Integer = 9
     Friend Const EGCurrentHGL As Integer = 10
@@ -173,7 +173,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const JctTypeListStartVal As Integer = 200
 
     ' First used in DeadEnd.vb.
-    Friend Const NoSpecialConditionModel As Integer = 0
+    Friend Const NoSpecialConditionModel As Integer = -1 ' as the other junctions without special-condition options give (area change, tee, orifice, venturi, screen)
     Friend Const PresentStatus As Integer = 1
     Friend Const NotPresentStatus As Integer = 2
 

@@ -4217,7 +4217,7 @@ Public Enum PressureTypes
     Gauge_Pressure
     Differential_Pressure
     Absolute
-    Gauge
+    Gauge = 1 ' ParameterData.PressureType's pressure (1, set on every load, UserOptions_Form.6.vb), handed to GetPreferredPressureUnits, whose differential form the pump's rise takes (Pump.15.vb)
 End Enum
 
 ''' <summary>Used in ChangeUnits_Form.vb, ComponentData.17.vb, CreateCvVsTime_Form.vb and 5 more.</summary>
@@ -4227,8 +4227,8 @@ End Enum
 
 ''' <summary>Used in Bend_Form.4.vb.</summary>
 Public Enum PipeModelFromEnum
-    PipeModelPivotMainline
-    PipeModelPivotDiverging
+    PipeModelPivotMainline = 5 ' no pipe geometry of this name (Pipe.Geometry takes GlobalDeclarations.PipeGeomEnum, 0 to 4): numbered past them, so no pipe is taken for one
+    PipeModelPivotDiverging = 6 ' as PipeModelPivotMainline
 End Enum
 
 ''' <summary>Used in Optimization_Mod.23.vb.</summary>

@@ -11,7 +11,7 @@ Partial Class Venturi_Form
     ''' Read once, when the form is constructed, so it holds the saved state from before any edits
     ''' made in this dialog.
     ''' </summary>
-    Dim ModelSavedStateAfterClose As modelSavedStateTypes = ModelSavedFlag
+    Public ModelSavedStateAfterClose As modelSavedStateTypes = ModelSavedFlag
     Dim TTController As New ToolTipController
 
     <System.Diagnostics.DebuggerNonUserCode()>

@@ -4,7 +4,7 @@ Partial Friend Class Venturi_Form
     ''' Saved state of the model, with the numbers of ModelSaveFlagEnum, kept while the form is
     ''' open so closing it can restore the state.
     ''' </summary>
-    Private Enum modelSavedStateTypes
+    Friend Enum modelSavedStateTypes
         modelIsSaved = 0
         modelNotSavedDoNotEraseOutput = 1
         modelNotSavedEraseOutputRequired = 2

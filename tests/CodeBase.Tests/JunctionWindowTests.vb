@@ -1,0 +1,120 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' J2 between two assigned pressures, its property window filled as a user fills it (issues 48 and
+''' 49): the model, built with the program's API from behind the licence check (SolverStart in
+''' SteadyRunTests.vb), and the window, opened as a double-click opens it.
+''' </summary>
+Friend Module JunctionWindows
+
+    ''' <summary>
+    ''' J1 (100 psia) -> P1 (500 ft) -> J2 of the type -> P2 (500 ft) -> J3 (Psia3), air at 70 deg. F,
+    ''' 4 in pipes.
+    ''' </summary>
+    Friend Function ModelWithJunction(ByVal JctType As JunctionTypeEnum, ByVal Psia3 As String) As AFTAPI.AFTAPIService
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        Assert.That(Api.AFTAPIAddJctByCoords(JctType, 2, 400, 200), [Is].Empty)
+        AddAssignedPressure(Api, 3, 700, 200, Psia3)
+        AddPipe(Api, 1, 1, 2, "500")
+        AddPipe(Api, 2, 2, 3, "500")
+        Return Api
+    End Function
+
+    ''' <summary>Types into a box and leaves it, as tabbing out does.</summary>
+    Friend Sub TypeInto(ByVal Box As Control, ByVal Text As String)
+        Box.Text = Text
+        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Opens J2's window (ShowJctSpecForm, as a double-click), types elevation 0 and what Fill types,
+    ''' presses OK. Returns whether OK closed the window (a window OK leaves open is cancelled).
+    ''' </summary>
+    Friend Function EnterJunctionWindow(Of T As Form)(ByVal Fill As Action(Of T), ByRef Log As DialogLog) As Boolean
+        Dim Closed As Boolean = False
+        Dim Cancel As Boolean
+        FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(2)
+        Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+            Function(F As Form)
+                If Not TypeOf F Is T Then Return False
+                CType(F, iCommonJunctionForm).cTXT_Elevation.Text = "0"
+                AnswerNested(Sub() Fill(CType(F, T)))
+                Dim OK = CType(F.Controls.Find("BTN_OK", True)(0), Button)
+                AnswerNested(Sub() OK.PerformClick())
+                Closed = Not F.Visible
+                If Not Closed Then F.DialogResult = DialogResult.Cancel
+                Return True
+            End Function)
+        Return Closed
+    End Function
+
+End Module
+
+''' <summary>Junction property windows that refused OK or faulted on it (issue 48).</summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class JunctionWindowTests
+
+    <TearDown>
+    Public Sub NewModel()
+        NewModelClearingOutput()
+    End Sub
+
+    Private Shared ReadOnly Property J2 As JunctionCommon
+        Get
+            Return JctObj(JctTagRegister.GetObjIndexFromTag(2))
+        End Get
+    End Property
+
+    ' Issue 48 (1): OK in the Area Change window stores the junction (DataOnCloseOK's 0 was its
+    ' "passed", which the window's close took for "failed").
+    <Test>
+    Public Sub AreaChangeTakesOK()
+        ModelWithJunction(JunctionTypeEnum.AREA_CHANGE, "90")
+        Dim Log As DialogLog = Nothing
+        Assert.That(EnterJunctionWindow(Of AreaChange_Form)(Sub(F)
+                                                           End Sub, Log), [Is].True, "OK closed the window")
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(J2.Elevation, [Is].EqualTo(0))
+        Assert.That(J2.Defined, [Is].True)
+    End Sub
+
+    ' Issue 48 (2): a smooth bend, r/D 1, takes OK with no error box (the bend's transient special
+    ' condition was 0, "none", so the close read the window's transient options, which it has not)
+    ' and is defined (the bend's pipes were taken for pivot pipes, which forced a user-specified K).
+    <Test>
+    Public Sub BendTakesOKWithoutError()
+        ModelWithJunction(JunctionTypeEnum.ELBOW, "90")
+        Dim Log As DialogLog = Nothing
+        Assert.That(EnterJunctionWindow(Of Bend_Form)(Sub(F)
+                                                          F.OPT_Type_Smooth.Checked = True
+                                                          TypeInto(F.TXT_R_D, "1")
+                                                      End Sub, Log), [Is].True, "OK closed the window")
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(J2.JElbow.R_D, [Is].EqualTo(1))
+        Assert.That(J2.Defined, [Is].True)
+    End Sub
+
+    ' Issue 48 (3): the Venturi window's OK ends with no exception (the close reads the window's
+    ' saved state, which the window kept private).
+    <Test>
+    Public Sub VenturiTakesOKWithoutException()
+        ModelWithJunction(JunctionTypeEnum.VENTURI, "90")
+        Dim Log As DialogLog = Nothing
+        Assert.That(EnterJunctionWindow(Of Venturi_Form)(Sub(F)
+                                                             TypeInto(F.TXT_FlowArea, "0.05")
+                                                             TypeInto(F.TXT_Loss, "0.5")
+                                                         End Sub, Log), [Is].True, "OK closed the window")
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(J2.Defined, [Is].True)
+    End Sub
+
+    ' Issue 48 (4): a new control valve is named for its type.
+    <Test>
+    Public Sub NewControlValveIsNamedControlValve()
+        Dim Api = NewAirModel()
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.CONTROL_VALVE, 2, 400, 200), [Is].Empty)
+        Assert.That(J2.Name, [Is].EqualTo("Control Valve"))
+    End Sub
+
+End Class
