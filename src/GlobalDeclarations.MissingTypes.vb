@@ -462,7 +462,9 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SOLVMOD2.14.vb.</summary>
     Public Enum OpenLegTypeEnum
-        INACTIVE
+        ' A solver leg of a type below it is open (SOLVMOD2.14.vb counts its flow into a
+        ' junction): legtypeClosed's number, the first type that is not (SolverLegObject.legtypeEnum).
+        INACTIVE = 8
     End Enum
     ''' <summary>Used in Optimization_Mod.3.vb.</summary>
     Public Enum OptFlagEnum

@@ -16,6 +16,8 @@ Partial Friend Module Pump_Mod
 
         If JctIndex > 0 Then
             With JctObj(JctIndex).JPump
+                ' A fixed flow, rise or ratio has no curve to check.
+                If .PumpType <> GlobalDeclarations.PumpTypeEnum.PumpTypeCurve Then Return True
                 With .PumpConfig(.CurrentConfig)
                     If .CurveFitType = 2 Then Return True
                     n = .NumCurveFitConsts - 1

@@ -107,6 +107,12 @@ Partial Module SOLVMOD2
                 If Z1 <= 0.0# Then Z1 = 1.0#
             End With
 
+            ' A compressor or fan inside the leg raises the pressure in the leg's direction by the
+            ' rise its PumpDPArray holds (the leg's resistance takes that rise out again).
+            If PrevPipe > 0 AndAlso JctObj(Jct).JctType = JunctionTypeEnum.PUMP AndAlso Not (JctIsFlowPump(Jct) Or Pump_Mod.PumpCtrlState(Jct) >= 4) Then
+                Po_1 += Sign(mdot) * CompressorDP(Jct, mdot)
+            End If
+
             CalcProp_Known_Ho_Po(Pipe, MdotPipe, Po_1, To_1, Ho_1, P1, T1, M1, Z1, gamma1)
             If FatalSolverErrorExists() Then Exit Sub
 
@@ -114,8 +120,13 @@ Partial Module SOLVMOD2
             ' flow in the given pipe's own orientation and charges a junction's own loss (a valve's
             ' Cv, say) to the pipe it issues into, the pipe-end losses to each pipe at their end:
             ' the loss into this pipe, and inside the leg the loss out of the previous one.
-            KLoss = KJct(Jct, Pipe, MdotPipe)
-            If PrevPipe > 0 Then KLoss += KJct(Jct, PrevPipe, MdotPrev)
+            ' A compressor or fan inside the leg has no K: it adds its rise (the leg's PumpDPArray).
+            If PrevPipe > 0 AndAlso JctObj(Jct).JctType = JunctionTypeEnum.PUMP Then
+                KLoss = 0.0#
+            Else
+                KLoss = KJct(Jct, Pipe, MdotPipe)
+                If PrevPipe > 0 Then KLoss += KJct(Jct, PrevPipe, MdotPrev)
+            End If
             If FatalSolverErrorExists() Then Exit Sub
             If KLoss > 0.0# And Po_1 > P1 Then
                 Po_1 = Po_1 - KLoss * (Po_1 - P1)

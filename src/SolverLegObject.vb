@@ -487,8 +487,11 @@ Class SolverLegObject
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
         legtypeKnownDirect = 10
-        legClosed_Pressure = 11
         legtypeArbitrary = 12
+        ' The first leg type of known flow: ReCalcFlowGroups (SOLVMOD2.13.vb) works out the
+        ' pressures of the dependent and inflow groups' legs from their flows, types from it up to
+        ' legtypeClosed, so it is legtypeDependent's number.
+        legClosed_Pressure = 1
         ' An unknown-flow (variable) leg: SolveMod.57.vb takes types below it as known flows and
         ' solves the rest, so it is legtypeVariable's number.
         legtypeUnknownFwd = 0

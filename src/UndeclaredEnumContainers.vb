@@ -100,11 +100,15 @@ Friend NotInheritable Class Junction_Cls
         ReliefConstantJctPressure
     End Enum
     Public Enum ModelStatusEnum
-        STATUSjctPressureForced
-        STATUSjctPressureDefined
-        STATUSjctPressureDefinedRVCV
-        STATUSjctPressureForcedRVCV
-        STATUSjctPressureUndefined
+        ' A junction's ModelStatus (IOFlowModule.Mod_StatEnum): a junction in no special condition
+        ' has its pressure defined, the open 0 that every reset sets, so valves and pumps stay open
+        ' (SetupBasicInternalJctArrays). The others are no status of this program's: numbered past
+        ' its statuses (0 to 13), so they match none.
+        STATUSjctPressureForced = 14
+        STATUSjctPressureDefined = 0
+        STATUSjctPressureDefinedRVCV = 15
+        STATUSjctPressureForcedRVCV = 16
+        STATUSjctPressureUndefined = 17
     End Enum
 End Class
 
@@ -136,9 +140,11 @@ Friend NotInheritable Class Valve_Data
         ppType_Auto
     End Enum
     Public Enum ValveStateEnum
-        ppState_Closed
-        ppState_ForcedOpen
-        ppState_ForcedIgnore
+        ' A valve's ValveState, as GlobalDeclarations.ValveStateConstants: 0 open, 1 closed; a flow
+        ' control valve in state 2 passes no flow (SolveMod.46.vb).
+        ppState_Closed = 1
+        ppState_ForcedOpen = 0
+        ppState_ForcedIgnore = 2
     End Enum
 End Class
 

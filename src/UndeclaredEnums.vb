@@ -1642,8 +1642,8 @@ End Enum
 
 ''' <summary>Used in SolveMod.62.vb.</summary>
 Public Enum pipelegnumEnum
-    pipelegdown
-    pipelegupstream
+    pipelegdown = 2 ' a junction's pipe slots, as ConstantsRevMod.pipelegnumEnum, which the same routines use (SolveMod.62.vb: JctCondString 1 "Upstream", 2 "Downstream")
+    pipelegupstream = 1
 End Enum
 
 ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
@@ -4179,10 +4179,14 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.26.vb.</summary>
 Public Enum PumpPropertiesTypeEnum
-    CDP_POLY_PERCENT
-    CDP_POLY_HEAD
-    RATIO_POLY
-    FAN_CURVE_FIT
+    ' Compared with the pump's PumpType (GlobalDeclarations.PumpTypeEnum) in CompressorDP, by the rise
+    ' each branch takes (Pump.7.vb): 4 a fixed pressure rise (PressureRiseSolver), 3 a fixed head rise
+    ' (HeadRiseSolver), 5 a fixed compression ratio; the fan curve fit is no pump type here: numbered
+    ' past them, so it matches none.
+    CDP_POLY_PERCENT = 4
+    CDP_POLY_HEAD = 3
+    RATIO_POLY = 5
+    FAN_CURVE_FIT = 10
 End Enum
 
 ''' <summary>Used in Pump.22.vb.</summary>
