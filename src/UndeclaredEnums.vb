@@ -4831,8 +4831,13 @@ End Enum
 ''' <summary>Used in SolveMod.35.vb.</summary>
 Public Enum StatusClosedEnum
     UseFlow
-    ClosedByScenario
-    ClosedByJunction
+    ' The closed statuses GetStatusFromClosedBy gives a ModelStatus from a closed-by tag: 3 and 4, as
+    ' the code reads them (SolveMod.46.vb and Graphics.3.vb: pipe or junction closed at 1, 3 or 4;
+    ' SolveMod.56.vb: a control valve at 3 or 4 checks its own tag; SolveMod.51.vb puts a status
+    ' above 2 back to its tag's), in declaration order. At 1 a pipe closed by a junction's tag was
+    ' taken for a pipe closed by itself, so the closed leg's pressures never reached that junction.
+    ClosedByScenario = 3
+    ClosedByJunction = 4
 End Enum
 
 ''' <summary>Used in Pump.11.vb.</summary>

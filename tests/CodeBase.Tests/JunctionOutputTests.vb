@@ -11,7 +11,8 @@ Public Class JunctionOutputTests
     End Sub
 
     ' J1 100 psia -> P1 (1000 ft) -> valve J2, closed in its window -> P2 (500 ft) -> J3 90 psia: the
-    ' valve's stagnation pressure loss reads N/A, DP_Jct's flag for a closed junction, not No Solution.
+    ' valve's stagnation pressure loss reads N/A, DP_Jct's flag for a closed junction, not No Solution,
+    ' and its pipes carry no flow (open, the valve passes about 2.1 lbm/s).
     <Test>
     Public Sub ClosedValveReadsAsClosed()
         Dim Api = NewAirModel()
@@ -38,6 +39,9 @@ Public Class JunctionOutputTests
         RunToCompletion("ClosedValve")
         Dim Loss = OutputValue(Api.AFTAPIGetJunctionCommonOutputValue(2, AFTAPIParameters.APIParamJunctionCommonOutput.PressureLossStagnationTotal, "psid"))
         Assert.That(GetSpecialOutputText(Loss), [Is].EqualTo("N/A"))
+        For Pipe = 1 To 2
+            Assert.That(OutputValue(Api.AFTAPIGetPipeOutputValue(Pipe, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].EqualTo(0).Within(0.001))
+        Next
     End Sub
 
 End Class
