@@ -198,7 +198,11 @@ Partial Module ComponentData
     Public Enum PipeOutputParams_HeaderOnly
         FlowRate_lbm_s
         FlowRate_cfs
-        Velocity
+        ' A design alert's Parameter is a pipe output parameter number: the Design Alert Manager
+        ' offers velocity as 7 (DesignAlertMgr_Form.3.vb; Velocity Average, AFTAPIParameters.6.vb),
+        ' and the literals below (41, 44 enthalpy, 123 saturation temperature, 140, 141 EGL, HGL) are
+        ' numbers of the same table.
+        Velocity = 7
         Pressure_psia_Avg
         Pressure_psia_Max_W
         Pressure_psig_Avg

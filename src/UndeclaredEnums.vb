@@ -850,7 +850,9 @@ Public Enum ParameterEnum
     parWFADTemperatureSaturation
     parWFADTemperatureStag
     parWFADArrowVolumetricFlowGPM
-    parVelocity
+    ' A design alert's Parameter is a pipe output parameter number; the Design Alert Manager offers
+    ' velocity as 7 (DesignAlertMgr_Form.3.vb; Velocity Average, AFTAPIParameters.6.vb).
+    parVelocity = 7
     parTSaturation
     parTSuperheat
     parHGL
@@ -3666,11 +3668,13 @@ End Enum
 
 ''' <summary>Used in GraphData_Form.22.vb.</summary>
 Public Enum SelectType
-    pipe_SelectAll
-    pipe_SelectInvert
-    pipe_SelectNone
-    pipe_SelectSpecial
-    pipe_SelectWkspChecked
+    ' SelectList's codes (GraphData_Form.6.vb), as the other lists' buttons pass them
+    ' (GraphData_Form.24.vb): 0 All, 1 None, 2 Invert, 3 Workspace, 4 Special.
+    pipe_SelectAll = 0
+    pipe_SelectInvert = 2
+    pipe_SelectNone = 1
+    pipe_SelectSpecial = 4
+    pipe_SelectWkspChecked = 3
 End Enum
 
 ''' <summary>Used in ImpulseImport.8.vb.</summary>
@@ -5579,8 +5583,10 @@ End Enum
 
 ''' <summary>Used in Output_Mod.3.vb.</summary>
 Public Enum WindowTypeEnum
-    etvOutputEnum
-    etvModelDataEnum
+    ' The window numbers of PrimaryWindowEnum, which IsAtleastOneShown's callers pass: 3 from the
+    ' Output window (SolveMod.74.vb), 2 from the Model Data window (ModelData_Mod.2.vb).
+    etvOutputEnum = 3
+    etvModelDataEnum = 2
 End Enum
 
 ''' <summary>Used in Pump_Form.6.vb.</summary>

@@ -1,0 +1,140 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Numbers seen by use (issue 45): the Model Data window's junction tables, a velocity design
+''' alert through a run to its line on the velocity profile, and the profile pipe list's None and
+''' Invert buttons. Models are built with the program's API and run through the Run command from
+''' behind the licence check (SolverStart in SteadyRunTests.vb).
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class NumbersSeenByUseTests
+
+    <TearDown>
+    Public Sub NewModel()
+        NewModelClearingOutput()
+    End Sub
+
+    ' Issue 45: three assigned pressures (100, 95, 90 psia) and two pipes; Window > Model Data shows
+    ' the Assigned Pressure tab, and its table holds each junction's pressure.
+    <Test>
+    Public Sub ModelDataShowsTheJunctionTable()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        AddAssignedPressure(Api, 3, 700, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "1000")
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Window_ModelData.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Dim Tab = FORMInput.TAB_MDJunctions.TabPages.Cast(Of TabPage).SingleOrDefault(Function(P) CStr(P.Tag) = "4")
+        Assert.That(Tab, [Is].Not.Null, "no Assigned Pressure tab")
+        Dim Grid = FORMInput.GRDLST_JunctionInput(4)
+        Dim Cells As New List(Of String)
+        For Row As Integer = 1 To Grid.Rows - 1
+            For Col As Integer = 0 To Grid.Cols - 1
+                Cells.Add(CStr(Grid.TextMatrix(Row, Col)).Trim)
+            Next
+        Next
+        Assert.That(Cells, Does.Contain("100").And.Contain("95").And.Contain("90"))
+    End Sub
+
+    ' Issue 45: a pipe alert "velocity at most 50 feet/sec" on P1 (J1 100 psia to J2 90 psia, 1000 ft
+    ' of 4 in: 58 to 65 ft/s) is taken at the Design Alert Manager's OK and through a run without a
+    ' unit error, and the velocity profile with its Alerts box checked draws the alert at 50.
+    <Test>
+    Public Sub VelocityAlertIsConvertedAsAVelocityAndDrawn()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Tools_DesignAlerts.PerformClick(),
+                                 Function(F As Form)
+                                     Dim Manager = TryCast(F, DesignAlertMgr_Form)
+                                     If Manager Is Nothing Then Return False
+                                     With Manager
+                                         .BTN_CreateDesignAlert.PerformClick()
+                                         .CMB_AvailableDA.SelectedIndex = .CMB_AvailableDA.RENVEVIAListGetIndex(7) ' Velocity
+                                         .CMB_ParamRange.SelectedIndex = 0
+                                         .CMB_DAUnits.SelectedIndex = .CMB_DAUnits.FindStringExact("feet/sec")
+                                         ' Typed, then left for the units box (LostFocus takes it).
+                                         .TXT_DAValue.Focus()
+                                         .TXT_DAValue.Text = "50"
+                                         .CMB_DAUnits.Focus()
+                                         .BTN_SelectPipes_All.PerformClick()
+                                         .BTN_OK.PerformClick()
+                                     End With
+                                     Return True
+                                 End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Dim Alert = DesignAlertMgr.DesignAlertSet(1).DesignAlertParam(1)
+        Assert.That({Alert.Parameter, Alert.Value, Alert.Units}, [Is].EqualTo({7, 50.0F, "feet/sec"}))
+
+        RunToCompletion("VelocityAlert")
+        Dim Graph = ShowProfile("Velocity", True)
+        Dim Line = Graph.Series.Cast(Of DevExpress.XtraCharts.Series).SingleOrDefault(Function(S) S.Name.EndsWith("(Max)"))
+        Assert.That(Line, [Is].Not.Null, "no alert line")
+        Assert.That(Line.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Select(Function(P) P.Values(0)), [Is].All.EqualTo(50).Within(0.01))
+    End Sub
+
+    ' Issue 45: J1 100, J2 95, J3 90 psia with P1 (J1-J2), P2 (J2-J3) and P3 (J1-J3); on Graph
+    ' Results' profile pipe list with P1 and P2 checked, Invert checks P3 alone, and None then
+    ' checks none.
+    <Test>
+    Public Sub PipeListNoneAndInvertDoWhatTheySay()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        AddAssignedPressure(Api, 3, 700, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "1000")
+        AddPipe(Api, 3, 1, 3, "2000")
+        RunToCompletion("PipeList")
+        Dim Checked = Function() FORMGraphData.chklst_ProfilePipes.CheckedIndices.Cast(Of Integer).ToArray()
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_GraphResults.PerformClick()
+                                     With FORMGraphData
+                                         Assert.That(.chklst_ProfilePipes.Items.Count, [Is].EqualTo(3))
+                                         .chklst_ProfilePipes.SetItemChecked(0, True)
+                                         .chklst_ProfilePipes.SetItemChecked(1, True)
+                                         .btn_ProfilePipesSelectList_Invert.PerformClick()
+                                         Assert.That(Checked(), [Is].EqualTo({2}), "Invert")
+                                         .btn_ProfilePipesSelectList_None.PerformClick()
+                                         Assert.That(Checked(), [Is].Empty, "None")
+                                     End With
+                                 End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+    End Sub
+
+End Class
+
+''' <summary>Graph Results' profile of the run's first pipe, as SteadyRunTests draws it.</summary>
+Friend Module ProfileGraph
+
+    ''' <summary>
+    ''' Window > Graph Results, the profile's parameter cell set to Parameter (and its Alerts cell
+    ''' checked when asked), P1 checked, Generate; returns the chart drawn.
+    ''' </summary>
+    Friend Function ShowProfile(ByVal Parameter As String, ByVal Alerts As Boolean) As DevExpress.XtraCharts.ChartControl
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_GraphResults.PerformClick()
+                                     With FORMGraphData.tvw_ProfileParameters
+                                         .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
+                                         .tvw_Params.FocusedColumn = .clParameter
+                                         .tvw_Params.ShowEditor()
+                                         Dim Editor = CType(.tvw_Params.ActiveEditor, ComboBox)
+                                         Editor.SelectedIndex = Editor.FindStringExact(Parameter)
+                                         .tvw_Params.CloseEditor()
+                                         If Alerts Then .tvw_Params.Nodes(0).SetValue(.clDesignAlerts, True)
+                                     End With
+                                     FORMGraphData.chklst_ProfilePipes.SetItemChecked(0, True)
+                                     FORMGraphData.btn_Apply.PerformClick()
+                                 End Sub, Nothing)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Return FORMGraph.GetGraphs().Single().GRA_Data
+    End Function
+
+End Module
