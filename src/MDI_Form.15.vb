@@ -397,7 +397,7 @@ Partial Friend Class MDI_Form
             PrimaryWindowActive = PrimaryWindowEnum.WORKSPACE_WINDOW
 
 
-            Dim MyFORMUndefineObjects As New UndefinedObjects_UC
+            Dim MyFORMUndefineObjects As UndefinedObjects_UC = FORMWorkspace.UndefinedObjectsForm1
             FORMWorkspace.Splitter_Undefined.Visible = True
             FORMWorkspace.pnlUndefined.Visible = True
             FORMWorkspace.pnlUndefined.Width = 300
