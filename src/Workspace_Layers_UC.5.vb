@@ -39,7 +39,7 @@ Partial Public Class Workspace_Layers_UC
         ' expand/collapse stay enabled then.
         Select Case If(TreeList_Layer.FocusedNode Is Nothing, -1, TreeList_Layer.FocusedNode.Level)
 
-            Case 0          'Standard layers
+            Case Is > 0     'Layers: the category headings are the level-0 rows (Initialize)
                 bbl_RenameLayer.Enabled = True
 
                 'We don't allow deleting the last standard layer
