@@ -685,8 +685,9 @@ ErrTrap:
             FORMMDI.MNU_EditCopyGraphics()
 
             ' The image is taken from the clipboard, so whatever MNU_EditCopyGraphics put there is
-            ' what gets saved.
-            ImageCopy = My.Computer.Clipboard.GetImage
+            ' what gets saved. Mono's clipboard gives no image in the Bitmap format; it gives the
+            ' bitmap back under its type's name, as the graph copy puts it there.
+            ImageCopy = If(My.Computer.Clipboard.GetImage, My.Computer.Clipboard.GetData(GetType(Bitmap).FullName))
 
             'Save the graph image
             ImageCopy.Save(FORMMDI.CMDialogSave.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)

@@ -716,6 +716,8 @@ errHandler:
                 End With
 
             Case PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
+                ' The graph goes to the clipboard as a bitmap data object: File > Save Graph As reads
+                ' it back, and Mono's clipboard returns a bitmap only under its type's name.
 
                 With FORMGraph.docGraphTiler
 
@@ -739,13 +741,13 @@ errHandler:
 
                             End If
 
-                            My.Computer.Clipboard.SetImage(bmpAnimate)
+                            Clipboard.SetDataObject(New DataObject(bmpAnimate), True)
 
                         Else
                             'not in animation mode
                             Dim bmp As Bitmap
                             bmp = FORMGraph.GraphGetImage(Imaging.ImageFormat.Bmp)
-                            My.Computer.Clipboard.SetImage(bmp)
+                            Clipboard.SetDataObject(New DataObject(bmp), True)
 
                         End If
 
@@ -761,7 +763,7 @@ errHandler:
                     If .GraphGroup.MultiScenario Then
                         Dim bmp As Bitmap
                         bmp = FORMGraph.GraphGetImage(Imaging.ImageFormat.Bmp)
-                        My.Computer.Clipboard.SetImage(bmp)
+                        Clipboard.SetDataObject(New DataObject(bmp), True)
                         Exit Select
                     End If
                 End With
@@ -812,10 +814,10 @@ errHandler:
                     Select Case ogGraphOptions.OptChosen
                         Case 0
                             Dim bmp As Bitmap = FORMGraph.GraphGetImage(Imaging.ImageFormat.Bmp)
-                            My.Computer.Clipboard.SetImage(bmp)
+                            Clipboard.SetDataObject(New DataObject(bmp), True)
                             Return
                         Case 1
-                            My.Computer.Clipboard.SetImage(bmpGraphArea)
+                            Clipboard.SetDataObject(New DataObject(bmpGraphArea), True)
 
                     End Select
                 Else

@@ -1184,9 +1184,22 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             If g IsNot Nothing Then
                 Dim tp As TabPage = g.PageOf(document)
                 If tp IsNot Nothing Then
+                    Dim Shown As Boolean = g.Tabs.SelectedTab Is tp
                     tp.Controls.Clear()
                     g.Tabs.TabPages.Remove(tp)
                     tp.Dispose()
+                    ' Mono's TabControl leaves hidden the page that takes the place of the shown page
+                    ' it removes; selected afresh (unnoticed, as MakePages does), it shows.
+                    Dim i As Integer = g.Tabs.SelectedIndex
+                    If Shown AndAlso i >= 0 Then
+                        _making = True
+                        Try
+                            g.Tabs.SelectedIndex = -1
+                            g.Tabs.SelectedIndex = i
+                        Finally
+                            _making = False
+                        End Try
+                    End If
                 End If
                 g.Items.Remove(DirectCast(document, Document))
             End If

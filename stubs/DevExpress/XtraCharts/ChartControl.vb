@@ -499,8 +499,57 @@ Namespace DevExpress.XtraCharts
 
 #Region "Painting"
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            HookContainers()
             Render(e.Graphics, ClientRectangle)
             MyBase.OnPaint(e)
+        End Sub
+
+        ' Asked for its image (DrawToBitmap), a container draws its children too on the framework;
+        ' Mono's draws only the container itself. So the chart draws itself into a container it sits
+        ' in while that container is drawn into a bitmap (Control.DrawToBitmap on the stack).
+        Private ReadOnly _containers As New List(Of Control)
+
+        Private Sub HookContainers()
+            Dim c = Parent
+            Do While c IsNot Nothing
+                If Not _containers.Contains(c) Then
+                    AddHandler c.Paint, AddressOf ContainerPaint
+                    _containers.Add(c)
+                End If
+                c = c.Parent
+            Loop
+        End Sub
+
+        Private Sub ContainerPaint(sender As Object, e As PaintEventArgs)
+            Dim container = DirectCast(sender, Control)
+            If Not Visible OrElse Not IsHandleCreated OrElse Not container.Contains(Me) Then Return
+            If Not New StackTrace().GetFrames().Any(Function(f) f.GetMethod()?.Name = "DrawToBitmap" AndAlso f.GetMethod().DeclaringType Is GetType(Control)) Then Return
+            Dim r = container.RectangleToClient(RectangleToScreen(ClientRectangle))
+            Dim state = e.Graphics.Save()
+            e.Graphics.IntersectClip(r)
+            e.Graphics.TranslateTransform(r.X, r.Y)
+            Render(e.Graphics, ClientRectangle)
+            e.Graphics.Restore(state)
+        End Sub
+
+        Protected Overrides Sub OnParentChanged(e As EventArgs)
+            HookContainers()
+            MyBase.OnParentChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            HookContainers()
+            MyBase.OnHandleCreated(e)
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then
+                For Each c In _containers
+                    RemoveHandler c.Paint, AddressOf ContainerPaint
+                Next
+                _containers.Clear()
+            End If
+            MyBase.Dispose(disposing)
         End Sub
 
         ''' <summary>Draws the whole chart into bounds.</summary>

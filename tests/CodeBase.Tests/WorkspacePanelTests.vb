@@ -1,0 +1,96 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Issue 46: the workspace's List Undefined Objects panel, the layer tree's heading rows, and
+''' File > Save Graph As, from behind the licence check (SolverStart in SteadyRunTests.vb).
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class WorkspacePanelTests
+
+    <TearDown>
+    Public Sub NewModel()
+        NewModelClearingOutput()
+    End Sub
+
+    ''' <summary>A 4 in pipe whose length is not given.</summary>
+    Private Shared Sub AddPipeWithoutLength(ByVal Api As AFTAPI.AFTAPIService, ByVal Tag As Integer, ByVal FromJct As Integer, ByVal ToJct As Integer)
+        Assert.That(Api.AFTAPIAddPipe(Tag, FromJct, ToJct), [Is].Empty)
+        Assert.That(Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.ID, "4", "inches"), Does.Contain("<error>None</error>"))
+        Assert.That(Api.AFTAPISetPipeValue(Tag, AFTAPIParameters.APIParamPipeInput.RoughnessVal, "0.0018", "inches"), Does.Contain("<error>None</error>"))
+    End Sub
+
+    ''' <summary>View > List Undefined Objects; the pipe numbers its panel lists.</summary>
+    Private Shared Function ListUndefinedPipes() As String()
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_View_ListUndefined.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(FORMWorkspace.pnlUndefined.Controls.Contains(FORMWorkspace.UndefinedObjectsForm1))
+        Return FORMWorkspace.UndefinedObjectsForm1.LST_UndefinedPipes.Items.Cast(Of AFTListItem).Select(Function(I) I.Name.Split(ControlChars.Tab)(0)).ToArray()
+    End Function
+
+    ' Issue 46: P3 lacks its length and is listed; the panel closed, P4 is added without a length,
+    ' and the next listing shows both.
+    <Test>
+    Public Sub UndefinedListShowsEachUndefinedPipe()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        AddAssignedPressure(Api, 3, 700, 200, "90")
+        AddPipeWithoutLength(Api, 3, 1, 2)
+        Assert.That(ListUndefinedPipes(), [Is].EqualTo({"3"}))
+        FORMWorkspace.UndefinedObjectsForm1.BarBTN_Close.PerformClick()
+        AddPipeWithoutLength(Api, 4, 2, 3)
+        Assert.That(ListUndefinedPipes(), [Is].EqualTo({"3", "4"}))
+    End Sub
+
+    ' Issue 46: clicking the layer tree's "Standard" heading row, and File > New with "Layer 1"
+    ' focused, raise nothing, and New leaves "Layer 1" under the heading.
+    <Test>
+    Public Sub LayerTreeTakesItsHeadingRowAndFileNew()
+        NewAirModel()
+        Dim Layers As Workspace_Layers_UC = FORMMDI.WorkspaceLayers
+        Dim Tree = Layers.TreeList_Layer
+        Dim LayerNames = Function() Tree.Nodes(1).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Select(Function(N) CStr(N.GetValue(Layers.cl_Layer))).ToArray()
+        Tree.FocusedNode = Tree.Nodes(1)
+        Assert.That(Layers.bbl_RenameLayer.Enabled, [Is].False, "a heading is no layer to rename")
+        Tree.FocusedNode = Tree.Nodes(1).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Single(Function(N) CStr(N.GetValue(Layers.cl_Layer)) = "Layer 1")
+        Dim Log = RunWithDialogs(Sub() FORMMDI.MNU_FileNew(), Nothing, DialogResult.No)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(LayerNames(), [Is].EqualTo({"Layer 1"}))
+    End Sub
+
+    ' Issue 46: with the pressure profile of a one-pipe run showing, File > Save Graph As answered
+    ' with graph.png writes the graph: inside its frame, the axes, labels and line are drawn.
+    <Test>
+    Public Sub SaveGraphAsWritesTheGraph()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        RunToCompletion("SaveGraph")
+        ShowProfile("Pressure Static", False)
+        Dim GraphFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "graph.png")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(GraphFile))
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_File_savegraphas.PerformClick(),
+                                 Function(F As Form)
+                                     If F.GetType().Name <> "DialogForm" OrElse F.Text <> "Save Graph As" Then Return False
+                                     AnswerFileDialog(F, GraphFile)
+                                     Return True
+                                 End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(GraphFile, Does.Exist)
+        ' GraphGetImage blacks out a 6-pixel band at the top and left; the graph lies inside it.
+        Dim Dark As Integer
+        Using Image As New Drawing.Bitmap(GraphFile)
+            For Y As Integer = 16 To Image.Height - 17
+                For X As Integer = 16 To Image.Width - 17
+                    If Image.GetPixel(X, Y).GetBrightness() < 0.5 Then Dark += 1
+                Next
+            Next
+        End Using
+        Assert.That(Dark, [Is].GreaterThan(500))
+    End Sub
+
+End Class
