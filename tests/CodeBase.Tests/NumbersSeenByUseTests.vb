@@ -62,7 +62,7 @@ Public Class NumbersSeenByUseTests
                                          .TXT_DAValue.Text = "50"
                                          .CMB_DAUnits.Focus()
                                          .BTN_SelectPipes_All.PerformClick()
-                                         .BTN_OK.PerformClick()
+                                         AnswerNested(Sub() .BTN_OK.PerformClick())
                                      End With
                                      Return True
                                  End Function)
