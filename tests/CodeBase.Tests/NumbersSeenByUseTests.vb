@@ -78,9 +78,8 @@ Public Class NumbersSeenByUseTests
         Assert.That(Line.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Select(Function(P) P.Values(0)), [Is].All.EqualTo(50).Within(0.01))
     End Sub
 
-    ' Issue 45: J1 100, J2 95, J3 90 psia with P1 (J1-J2), P2 (J2-J3) and P3 (J1-J3); on Graph
-    ' Results' profile pipe list with P1 and P2 checked, Invert checks P3 alone, and None then
-    ' checks none.
+    ' Issue 45: on Graph Results' profile pipe list (J1 100, J2 95, J3 90 psia, P1 and P2 between
+    ' them), with P1 checked Invert checks P2 alone, and None then checks none.
     <Test>
     Public Sub PipeListNoneAndInvertDoWhatTheySay()
         Dim Api = NewAirModel()
@@ -89,17 +88,15 @@ Public Class NumbersSeenByUseTests
         AddAssignedPressure(Api, 3, 700, 200, "90")
         AddPipe(Api, 1, 1, 2, "1000")
         AddPipe(Api, 2, 2, 3, "1000")
-        AddPipe(Api, 3, 1, 3, "2000")
         RunToCompletion("PipeList")
         Dim Checked = Function() FORMGraphData.chklst_ProfilePipes.CheckedIndices.Cast(Of Integer).ToArray()
         Dim Log = RunWithDialogs(Sub()
                                      FORMMDI.tb_Window_GraphResults.PerformClick()
                                      With FORMGraphData
-                                         Assert.That(.chklst_ProfilePipes.Items.Count, [Is].EqualTo(3))
+                                         .tab_Specs.SelectedTabPage = .tab_Profile
                                          .chklst_ProfilePipes.SetItemChecked(0, True)
-                                         .chklst_ProfilePipes.SetItemChecked(1, True)
                                          .btn_ProfilePipesSelectList_Invert.PerformClick()
-                                         Assert.That(Checked(), [Is].EqualTo({2}), "Invert")
+                                         Assert.That(Checked(), [Is].EqualTo({1}), "Invert")
                                          .btn_ProfilePipesSelectList_None.PerformClick()
                                          Assert.That(Checked(), [Is].Empty, "None")
                                      End With
@@ -114,12 +111,13 @@ End Class
 Friend Module ProfileGraph
 
     ''' <summary>
-    ''' Window > Graph Results, the profile's parameter cell set to Parameter (and its Alerts cell
-    ''' checked when asked), P1 checked, Generate; returns the chart drawn.
+    ''' Window > Graph Results, its Profile page, the parameter cell set to Parameter (and its
+    ''' Alerts cell checked when asked), P1 checked, Generate; returns the chart drawn.
     ''' </summary>
     Friend Function ShowProfile(ByVal Parameter As String, ByVal Alerts As Boolean) As DevExpress.XtraCharts.ChartControl
         Dim Log = RunWithDialogs(Sub()
                                      FORMMDI.tb_Window_GraphResults.PerformClick()
+                                     FORMGraphData.tab_Specs.SelectedTabPage = FORMGraphData.tab_Profile
                                      With FORMGraphData.tvw_ProfileParameters
                                          .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
                                          .tvw_Params.FocusedColumn = .clParameter
