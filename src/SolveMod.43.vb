@@ -196,6 +196,12 @@ Partial Module SolveMod
                         ' rather than the junction's own pressure.
                         If PumpCtrlState(LeftJct) >= 5 Or JctIsPRV(LeftJct) Then
                             RefPressure = PipeObj(LeftPipe).OutputPressureStag(LeftEndpointIndex)
+                            ' A PRV set to a static pressure (Stagnation 1) holds that pressure
+                            ' plus its outlet pipe's dynamic pressure, refigured at this flow for
+                            ' the next pass, as TransientUpdate converts it.
+                            If JctIsPRV(LeftJct) AndAlso JctObj(LeftJct).JControlValve.Stagnation = 1 AndAlso JctObj(LeftJct).JControlValve.OverrideState = cvoverrideStateEnum.cvoverrideStateNormal Then
+                                JctObj(LeftJct).OutputPressureStag = JctObj(LeftJct).JControlValve.PrSet + DynPressureInPipe_Arrow(LeftJct, LeftPipe, MDot, False, False)
+                            End If
                         Else
                             RefPressure = JctObj(LeftJct).OutputPressureStag
                         End If

@@ -77,6 +77,24 @@ Public Class ValveRunTests
         Assert.That(PipeValue(1, AFTAPIParameters.APIParamPipeOutput.PressureStaticOutlet, "psia"), [Is].EqualTo(93.05).Within(0.5).Percent)
     End Sub
 
+    ' Issue 49 (2): the same valve with its set point taken as static (the window's "Static"
+    ' option). By hand: P2 takes 3.080 lbm/s from 70 psia static to J3's 60 psia; that flow through
+    ' P1 from J1's 100 psia leaves 92.75 psia static at the valve's inlet.
+    <Test>
+    Public Sub ControlValveHoldsItsStaticSetPressure()
+        Api = ModelWithJunction(JunctionTypeEnum.CONTROL_VALVE, "60")
+        Dim Log As DialogLog = Nothing
+        Assert.That(EnterJunctionWindow(Of ControlValve_Form)(Sub(F)
+                                                                  F.OPT_ValveType_PRV.Checked = True
+                                                                  F.OPT_Stagnation_Static.Checked = True
+                                                                  TypeInto(F.TXT_Control, "70")
+                                                              End Sub, Log), [Is].True)
+        RunToCompletion("ControlValveStaticRun")
+        Assert.That(PipeValue(2, AFTAPIParameters.APIParamPipeOutput.PressureStaticInlet, "psia"), [Is].EqualTo(70).Within(0.1).Percent)
+        Assert.That(PipeValue(2, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"), [Is].EqualTo(3.08).Within(0.5).Percent)
+        Assert.That(PipeValue(1, AFTAPIParameters.APIParamPipeOutput.PressureStaticOutlet, "psia"), [Is].EqualTo(92.75).Within(0.5).Percent)
+    End Sub
+
     ' Issue 49 (3): a compressor with a fixed 20 psid rise, J3 90 psia. By hand: 4.48 lbm/s, P1
     ' 99.44 -> 84.0 psia static, P2 104.0 -> 89.37 psia.
     <Test>
