@@ -33,6 +33,7 @@ Partial Module SOLVMOD2
         Dim ASonic As Double
         Dim DPHydro, MaxMach As Double
         Dim KLoss As Double
+        Dim PumpInsideLeg As Boolean
         Dim SinglePipe As Integer = 0
         Dim StartPipe As Integer = LimitPipe
 
@@ -109,7 +110,8 @@ Partial Module SOLVMOD2
 
             ' A compressor or fan inside the leg raises the pressure in the leg's direction by the
             ' rise its PumpDPArray holds (the leg's resistance takes that rise out again).
-            If PrevPipe > 0 AndAlso JctObj(Jct).JctType = JunctionTypeEnum.PUMP AndAlso Not (JctIsFlowPump(Jct) Or Pump_Mod.PumpCtrlState(Jct) >= 4) Then
+            PumpInsideLeg = PrevPipe > 0 AndAlso JctObj(Jct).JctType = JunctionTypeEnum.PUMP
+            If PumpInsideLeg AndAlso Not (JctIsFlowPump(Jct) Or Pump_Mod.PumpCtrlState(Jct) >= 4) Then
                 Po_1 += Sign(mdot) * CompressorDP(Jct, mdot)
             End If
 
@@ -121,7 +123,7 @@ Partial Module SOLVMOD2
             ' Cv, say) to the pipe it issues into, the pipe-end losses to each pipe at their end:
             ' the loss into this pipe, and inside the leg the loss out of the previous one.
             ' A compressor or fan inside the leg has no K: it adds its rise (the leg's PumpDPArray).
-            If PrevPipe > 0 AndAlso JctObj(Jct).JctType = JunctionTypeEnum.PUMP Then
+            If PumpInsideLeg Then
                 KLoss = 0.0#
             Else
                 KLoss = KJct(Jct, Pipe, MdotPipe)

@@ -524,13 +524,7 @@ Namespace C1.Win.C1Preview
                         If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
                             ' The pane leaves its preview controller on the document, and printing into that one would
                             ' also dispose the page pictures the pane paints: the print goes to the printer.
-                            Dim previewController = doc.PrintController
-                            Try
-                                doc.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
-                                doc.Print()
-                            Finally
-                                doc.PrintController = previewController
-                            End Try
+                            Global.C1.C1Preview.Export.DocumentPrinting.PrintThrough(doc, New PrintControllerWithStatusDialog(New StandardPrintController))
                         End If
                     End Using
                 End Sub)
@@ -608,13 +602,7 @@ Namespace C1.Win.C1Preview
         ''' <summary>Writes the page the pane shows as a JPEG picture, printed as the pane prints its pages.</summary>
         Private Sub SavePagePicture(doc As PrintDocument, fileName As String)
             Dim pages As New PreviewPrintController
-            Dim previewController = doc.PrintController
-            Try
-                doc.PrintController = pages
-                doc.Print()
-            Finally
-                doc.PrintController = previewController
-            End Try
+            Global.C1.C1Preview.Export.DocumentPrinting.PrintThrough(doc, pages)
             Dim infos = pages.GetPreviewPageInfo()
             If infos.Length = 0 Then Return
             infos(Math.Min(_pane.StartPage, infos.Length - 1)).Image.Save(fileName, Imaging.ImageFormat.Jpeg)
@@ -660,6 +648,19 @@ End Namespace
 
 Namespace C1.C1Preview.Export
 
+    ''' <summary>Prints a document through a controller of its own, leaving the document's controller as it was.</summary>
+    Friend Module DocumentPrinting
+        Friend Sub PrintThrough(doc As PrintDocument, controller As PrintController)
+            Dim previousController = doc.PrintController
+            Try
+                doc.PrintController = controller
+                doc.Print()
+            Finally
+                doc.PrintController = previousController
+            End Try
+        End Sub
+    End Module
+
     ''' <summary>Writes the pages of a PrintDocument to a PDF file, each page as a picture.</summary>
     Public Class PdfExporter
         Public Property Document As Object
@@ -680,14 +681,8 @@ Namespace C1.C1Preview.Export
             End If
             ' Print the document into page pictures.
             Const dpi As Integer = 150
-            Dim oldController = doc.PrintController
             Dim controller As New PagePictureController(dpi)
-            Try
-                doc.PrintController = controller
-                doc.Print()
-            Finally
-                doc.PrintController = oldController
-            End Try
+            PrintThrough(doc, controller)
             Dim images As New List(Of Tuple(Of Byte(), Integer, Integer, Double, Double))
             For Each p In controller.Pages
                 Dim bmp = p.Item1
