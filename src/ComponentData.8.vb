@@ -10,7 +10,7 @@ Partial Module ComponentData
     ''' Name describe the setting. A setting that does not apply to the object's current
     ''' configuration normally comes back as "N/A" in both Value and ReturnUnits. ParamError is only
     ''' ever set here, never cleared, so a reused ParamInfo can still carry an earlier error.
-    ''' ObjInfo.Index goes straight into PipeObj or JctObj with no range or type check.
+    ''' ObjInfo.Index goes straight into PipeObj or JctObj with no range check.
     ''' </summary>
     Friend Sub APIGetInputParameterData(ByRef ParamInfo As APIParameterInfo, ByVal ObjInfo As APIObjectInfo)
 
@@ -23,9 +23,39 @@ Partial Module ComponentData
         ' would silently turn conversion off.
         ReturnUnits = ParamInfo.ReturnUnits
 
-        ' The parameter ID alone decides which collection is read. ObjInfo.Index is taken as a
-        ' pipe index for pipe settings and as a junction index for junction settings, and nothing
-        ' here checks that it matches.
+        ' A junction's common settings carry the numbers of the pipe settings below
+        ' (prmJctCommElevIn to prmJctCommInitialGuessPressure, as ChangeJctParams reads them), so
+        ' for a junction they are read here from the junction and the pipe cases are skipped.
+        If ObjInfo.Type = AFTAPI.ObjectType.Junction AndAlso ParamInfo.ChangeParamEquivalentID < ChangeParamsEnum.prmJctCommInitialGuessTemperature Then
+            ParamInfo.DataType = "Single"
+            ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, ParamInfo.ChangeParamEquivalentID)
+            ParamInfo.ReturnUnits = "None"
+            With JctObj(ObjInfo.Index)
+                Select Case ParamInfo.ChangeParamEquivalentID
+                    Case ChangeParamsEnum.prmJctCommElevIn
+                        ParamInfo.Value = CStr(.Elevation)
+                        ParamInfo.ReturnUnits = .ElevationUnits
+                    Case ChangeParamsEnum.prmJctCommElevOut
+                        ParamInfo.Value = CStr(.ElevationOut)
+                        ParamInfo.ReturnUnits = .ElevationUnits
+                    Case ChangeParamsEnum.prmJctCommDesignFct
+                        ParamInfo.Value = CStr(.DesignFactor)
+                    Case ChangeParamsEnum.prmJctCommSpecialCond
+                        ParamInfo.Value = CStr(.SpecialCondition)
+                    Case ChangeParamsEnum.prmJctCommOptLevel
+                        ParamInfo.Value = CStr(.JctOptimizationLevel)
+                    Case ChangeParamsEnum.prmJctCommName
+                        ParamInfo.Value = .Name
+                    Case ChangeParamsEnum.prmJctCommInitialGuessPressure
+                        ParamInfo.Value = CStr(.InitialPressure)
+                        ParamInfo.ReturnUnits = .InitialPressureUnits
+                End Select
+            End With
+            GoTo ConvertUnits
+        End If
+
+        ' Otherwise the parameter ID alone decides which collection is read. ObjInfo.Index is
+        ' taken as a pipe index for pipe settings and as a junction index for junction settings.
         Select Case ParamInfo.ChangeParamEquivalentID
 
             'PIPES
@@ -110,7 +140,7 @@ Partial Module ComponentData
                 ParamInfo.DataType = "Single"
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeID)
                 ParamInfo.Value = CStr(PipeObj(ObjInfo.Index).ID)
-                ParamInfo.ReturnUnits = "None"
+                ParamInfo.ReturnUnits = PipeObj(ObjInfo.Index).IDUnits
 
             Case ChangeParamsEnum.prmPipeDuctHeight
                 ParamInfo.DataType = "Single"
@@ -1467,6 +1497,7 @@ Partial Module ComponentData
 
         End Select
 
+ConvertUnits:
         'Test validity of the units conversion. 
         If (ParamInfo.Name = "") Then
             ' Under VB string rules a Nothing Name also equals "", so both become "ERR". The Case

@@ -42,45 +42,27 @@ Partial Class JunctionCommon
 
             Case ComponentData.ChangeParamsEnum.prmPipeDesignFctAddLoss
 
-                If (JctType <> 2) Then
-                    CurrentSingleValue = mvarElevation
+                CurrentSingleValue = mvarElevation
 
-                    If (NewUnitsParam Is Nothing) Or (NewUnitsParam = "None") Then
-                        'If no units are passed in, then make sure that current (or default) units are valid
-                        If (UnitsExist(mvarElevationUnits) = False) Then
-                            mvarElevationUnits = SolverUnits(0)
-                        End If
-                    Else
-                        'use passed in units
-                        mvarElevationUnits = NewUnitsParam
+                If (NewUnitsParam Is Nothing) Or (NewUnitsParam = "None") Then
+                    'If no units are passed in, then make sure that current (or default) units are valid
+                    If (UnitsExist(mvarElevationUnits) = False) Then
+                        mvarElevationUnits = SolverUnits(0)
                     End If
-
-                    Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
-
-                    If (Retval = ChangeObjErrorEnum.chngerrNone) Then
-                        'Make sure that the units are valid before changing the current value
-                        If (UnitsExist(mvarElevationUnits) = True) Then
-                            Elevation = CurrentSingleValue
-                        Else
-                            Retval = ChangeObjErrorEnum.chngerrParamNoUnits
-                        End If
-                    End If
-                ElseIf (JctType = 2) Then
-                    'Treat as peak flowrate
-                    CurrentSingleValue = mvarElevation
-                    Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
-
-                    If (Retval = ChangeObjErrorEnum.chngerrNone) Then
-                        'Make sure that the units are valid before changing the current value
-                        If (UnitsExist(mvarElevationUnits) = True) Then
-                            Elevation = CurrentSingleValue
-                        Else
-                            Retval = ChangeObjErrorEnum.chngerrParamNoUnits
-                        End If
-                    End If
-
                 Else
-                    Retval = ChangeObjErrorEnum.chngerrParamConflict
+                    'use passed in units
+                    mvarElevationUnits = NewUnitsParam
+                End If
+
+                Call ChangeSingleValue(ChangeCode, NewSingleParam, CurrentSingleValue, Retval)
+
+                If (Retval = ChangeObjErrorEnum.chngerrNone) Then
+                    'Make sure that the units are valid before changing the current value
+                    If (UnitsExist(mvarElevationUnits) = True) Then
+                        Elevation = CurrentSingleValue
+                    Else
+                        Retval = ChangeObjErrorEnum.chngerrParamNoUnits
+                    End If
                 End If
 
             Case ComponentData.ChangeParamsEnum.prmPipeDesignFctHT

@@ -38,4 +38,37 @@ Public Class ApiSetValueTests
         RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
     End Sub
 
+    ' A tank's and an assigned pressure's inlet elevation and a pipe's ID, set through the API with
+    ' units, read back through the API as set, in the units asked for; the tank's is stored. A
+    ' junction tag that does not exist is answered with the API's own error.
+    <Test>
+    Public Sub ElevationsAndPipeIDReadBackAsSet()
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Api.AFTAPICreateNewModel()
+        Api.AFTAPIAddJctByCoords(JunctionTypeEnum.TANK, 1, 100, 200)
+        Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 500, 200)
+        Api.AFTAPIAddPipe(1, 1, 2)
+        Dim Elev = AFTAPIParameters.APIParamJunctionCommonInput.ElevIn
+        Dim Replies = {
+            Api.AFTAPISetJunctionCommonValue(1, Elev, "10", "feet"),
+            Api.AFTAPISetJunctionCommonValue(2, Elev, "10", "feet"),
+            Api.AFTAPISetPipeValue(1, AFTAPIParameters.APIParamPipeInput.ID, "4", "inches")}
+        Assert.That(Replies, Has.All.Contains("<error>None</error>"))
+        Assert.That(JctObj(1).JctElevation, [Is].EqualTo(10.0F).Within(0.001))
+        Replies = {
+            Api.AFTAPIGetJunctionCommonInputValue(1, Elev, "feet"),
+            Api.AFTAPIGetJunctionCommonInputValue(2, Elev, "feet"),
+            Api.AFTAPIGetPipeInputValue(1, AFTAPIParameters.APIParamPipeInput.ID, "inches")}
+        Assert.That(Replies, Has.All.Contains("<error>None</error>"))
+        Assert.That(Replies.Take(2), Has.All.Contains(">10</value>").And.Contains("<units>feet</units>"))
+        Assert.That(Replies(2), Does.Contain(">4</value>").And.Contain("<units>inches</units>"))
+        Assert.That(Api.AFTAPIGetJunctionCommonInputValue(2, AFTAPIParameters.APIParamJunctionCommonInput.Name),
+                    Does.Contain("<error>None</error>").And.Contain(">" & JctObj(2).Name & "</value>"))
+        Assert.That(Api.AFTAPIGetJunctionCommonInputValue(3, Elev, "feet"), Does.Contain("<error>No Junction with the given tag exists</error>"))
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
 End Class
