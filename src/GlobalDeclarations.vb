@@ -2710,7 +2710,7 @@ Friend Module GlobalDeclarations
         jctAccumulator = 84
         jctBleedValve = 85
         jctFlowMeas = 86
-        jctFlowRateQ = 87
+        jctFlowRateQ = FLOW_KNOWN ' FindKnownFlowInLeg's "Q jct" giving a set leg its flow: the assigned flow, whose legs DetermineLegStatus sets (SolveMod.63.vb:534), FlowJct signed as SetJctSpecificData sets it
         JctTypeRoe = 88
         JctTypeDemand = 89
         JctTypeCavity = 90

@@ -487,7 +487,10 @@ Class SolverLegObject
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
         legtypeKnownDirect = 10
-        legtypeArbitrary = 12
+        ' The first leg type MapFlowGroups (SOLVMOD2.24.vb) groups by its flow path: above the
+        ' dependent legs, whose own branch follows it, and not above the summed leg, which
+        ' SetFlowGroup groups as it does the set internal one, so it is legtypeSummed's number.
+        legtypeArbitrary = 4
         ' The first leg type of known flow: ReCalcFlowGroups (SOLVMOD2.13.vb) works out the
         ' pressures of the dependent and inflow groups' legs from their flows, types from it up to
         ' legtypeClosed, so it is legtypeDependent's number.
