@@ -7053,7 +7053,10 @@ End Enum
 
 ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
 Public Enum PressureTypeConstants
-    [Static]
+    ' The relief valve's CrackPressureType for settings read as pressures: 1, as the window's
+    ' Pressure option (Tag "1", JReliefValvePressureTypeEnum.Pressure on load) and SolveMod.46.vb's
+    ' "Absolute pressure readings" case; 0 there reads them as head in feet.
+    [Static] = 1
 End Enum
 
 ''' <summary>Used in GraphList_Form.6.vb.</summary>
