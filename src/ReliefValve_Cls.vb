@@ -594,8 +594,8 @@ Partial Friend Class ReliefValve
                         BaseArea = 3.1415927 / 4 * (mvarBaseAreaValue * Convert_To_Feet(mvarBaseAreaUnits)) ^ 2
                     End If
 
-                Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
-                    ' Downstream base area always comes from the junction's first pipe.
+                Case BaseAreaTypeEnum.baseareaUpstream, BaseAreaTypeEnum.baseareaUpstreamReduced
+                    ' Upstream base area (types 0 and 4, as compared below) comes from the junction's first pipe.
                     TempJctPipeNum = System.Math.Abs(JctObj(JctNum).PipeNumber(1))
                     TempJctPipeIndex = PipeIndexFromTag(TempJctPipeNum)
                     ' A pipe index of 0 means the tag was not found, and BaseArea stays -1.
@@ -612,8 +612,8 @@ Partial Friend Class ReliefValve
                     mvarBaseAreaValue = 0
                     mvarBaseAreaUnits = "None"
 
-                Case BaseAreaTypeEnum.baseareaUpstream, BaseAreaTypeEnum.baseareaUpstreamReduced
-                    ' Upstream base area uses the second pipe when the junction has more than one,
+                Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
+                    ' Downstream base area (types 1 and 5, as compared below) uses the second pipe when the junction has more than one,
                     ' otherwise the first.
                     If JctObj(JctNum).NumberOfPipes > 1 Then
                         TempJctPipeNum = System.Math.Abs(JctObj(JctNum).PipeNumber(2))

@@ -609,6 +609,9 @@ Partial Module SolveMod
                 Case 21   ' Pressure Relief Valve
                     With JctObj(JctNum).JReliefValve
                         SpecialJctsInModel = True
+                        ' A run starts with the valve closed (as ClearModelStatus sets it): the
+                        ' special junction check only opens a closed valve.
+                        .ValveState = reliefvalveOpenCloseEnum.reliefvalveClosed
 
                         ' Setpoints are recomputed only when the units for the active sensing mode
                         ' exist. Otherwise the previous crack, blowdown and overpressure values

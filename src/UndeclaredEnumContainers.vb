@@ -65,9 +65,14 @@ Friend NotInheritable Class IOFlowModule
         otJctSpray = 16
     End Enum
     Public Enum ReliefValveTypeEnum
-        rvtypeThreePos
-        rvtypeAutoControl
-        rvtypeFCVControlOnOff
+        ' Compared with a relief valve's ValveType, which its window stores as 1 internal, 2 at exit,
+        ' 3 inline exit (ReliefValveTypeConstants; ReliefValve.5.vb:160-165): this program has no
+        ' three-position, auto-control or on/off FCV relief valve, so they are numbered past 3 and
+        ' match none. A closed relief valve passes no flow by its ValveState (IsKnownFlow,
+        ' FindKnownFlowInLeg), not by these cases.
+        rvtypeThreePos = 4
+        rvtypeAutoControl = 5
+        rvtypeFCVControlOnOff = 6
     End Enum
 End Class
 
@@ -259,7 +264,7 @@ Friend NotInheritable Class ValveComponent
     End Sub
     Public Enum VALVELOSSTYPE
         COEFFICIENTKV = 7 ' valve LossType 0 Cv, 1 K, 7 Kv (losstypeEnum); the Kv case converts with Kv_To_Cv (SOLVMOD2.19.vb:149, 204-206)
-        COEFFICIENTCV = 0
+        COEFFICIENTCV = 5 ' read only in the relief valve's case (SOLVMOD2.19.vb:207), which takes Cv from MaxCv and RawDataSetCv: the valve fills them only for its loss type 5, Cv vs pressure (ReliefValve.11.vb:721-746); its constant Cv 0 takes LossValue (Case Else)
         COEFFICIENTK = 1
     End Enum
     Public Enum ReliefValveValveType

@@ -3103,8 +3103,9 @@ End Enum
 
 ''' <summary>Used in SolveMod.51.vb.</summary>
 Public Enum jValveStateEnum
-    jValveStateOpening
-    jValveStateOpen
+    ' A relief valve's ValveState (GetJctState: jctstatusEnum 0 open, 1 closed; reliefvalveOpenCloseEnum).
+    jValveStateOpening = 1 ' SpecialJctStatus's "RV Opening" case follows ReliefValveStateChange, which reports an opening only from reliefvalveClosed (SolveMod.84.vb:478, 530)
+    jValveStateOpen = 0 ' jctstatusOpen; ReliefValve.9.vb:106 "valve is initially open" 0
 End Enum
 
 ''' <summary>Used in JunctionCommon.2.vb.</summary>

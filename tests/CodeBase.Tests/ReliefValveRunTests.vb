@@ -47,7 +47,7 @@ Public Class ReliefValveRunTests
     ' Issue 55: above its crack pressure the valve opens. By the ISA gas-valve formula and
     ' isothermal Darcy-Weisbach, Cv 50 wide open passes 1.53 lbm/s with 98.2 psia static at its
     ' inlet.
-    <Test, Ignore("Issue 55, left open: the steady run closes the valve's pipes at every pass (SetModelStatus's relief-valve case), so it passes no flow")>
+    <Test>
     Public Sub ReliefValveOpensAboveItsCrackPressure()
         RunReliefValveModel("100")
         Assert.That(P1MassFlow(), [Is].EqualTo(1.53).Within(1).Percent)
