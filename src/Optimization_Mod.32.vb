@@ -264,10 +264,10 @@ Partial Module Optimization_Mod
     gscMethodSLP = 2
     gscMethodSQP = 3
     gscMethodMax = gscMethodSQP
-    ' Names the code uses for which no stored value is known: numbered after the last
-    ' member, so they match no value stored or compared elsewhere.
-    SingleObjectiveConst = 4
-    MultiObjectiveLS = 5
+    ' The goal-seek methods as GoalSeekMethod holds them: 0 Least Squares, 1 Beta Method
+    ' (GetGSCGoalSeekMethodText; the Beta Method's variable in slot 1, SetupDesignVariables).
+    SingleObjectiveConst = 1
+    MultiObjectiveLS = 0
   End Enum
   'Difference
   Friend Enum optDifferenceEnum

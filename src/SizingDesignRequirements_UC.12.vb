@@ -441,6 +441,9 @@ Partial Friend Class SizingDesignRequirements_UC
                     CommonControls.SetGridCellDataInteger(GRD_DesignRequirements, PT, DC_Idx, grdDRColEnum.colType)
             End Select
         End With
+        ' The pick is now the row's parameter, so the second notice of one pick (the list closing
+        ' after SelectionChangeCommitted) leaves at the check above and adds no second parameter.
+        If FilledCol = grdDRColEnum.colLoc Then PreviousParameterSelection = CStr(CMB_DesignReqEditor.SelectedItem)
 
         'Update header
         UpdateDRApplicationGridHeaders()

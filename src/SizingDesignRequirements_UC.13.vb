@@ -172,7 +172,7 @@ Partial Friend Class SizingDesignRequirements_UC
             For ConsTypeLoop As Integer = 1 To .NumConstraintTypes
                 If .ConstraintTypeFamilyName(ConsTypeLoop) = CurrentFamilyName Then
                     If .ConstraintTypeLocation(ConsTypeLoop) = ParamLocationValue Then
-                        If .ConstraintType(ConsTypeLoop) = ConstraintMaxMinValue Then
+                        If .ConstraintMinMax(ConsTypeLoop) = ConstraintMaxMinValue Then
                             NewParameterTypeIndex = ConsTypeLoop
                             Exit For
                         End If

@@ -1923,7 +1923,9 @@ End Enum
 
 ''' <summary>Used in Optimization_Mod.23.vb.</summary>
 Public Enum OptimizationCodeEnum
-    DOTContinuousGAHybrid
+    ' Compared with OptimizationData.Method. Names the code uses for which no stored value is known:
+    ' numbered after the sizing methods (optMethodEnum, 1 to 13), so they match no method a model holds.
+    DOTContinuousGAHybrid = 14
     GAContinuous
     GADiscrete
     GADiscreteImproved

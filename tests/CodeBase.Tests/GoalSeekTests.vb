@@ -69,11 +69,11 @@ Public Class GoalSeekTests
         Assert.That(Offered, [Is].EqualTo({"Pressure", "Temperature"}))
     End Sub
 
-    ' Issue 47 (1, 2): with J1's pressure the variable and P1's mass flow = 2 lbm/s the goal, Run
-    ' ends through the program's own error path: the optimiser answers that it could not run, the
-    ' progress window shows the program's message and closes, and no exception is left.
+    ' Issue 54 (1): with J1's pressure the variable and P1's mass flow = 2 lbm/s the goal, Run
+    ' completes with the goal met; the Output window's GSC tables show J1 at 96.17 psia (by hand:
+    ' isothermal Darcy-Weisbach with Colebrook) and P1's flow 2 lbm/s within the goal's tolerance.
     <Test>
-    Public Sub GoalSeekRunEndsWithTheProgramsOptimiserMessage()
+    Public Sub GoalSeekRunReachesTheGoal()
         Dim Log = InSection(Of AS_GSCVariablesUC)("Variables", Sub(UC) UC.BTN_NewVariable.PerformClick())
         Assert.That(Log.Failure, [Is].Null)
         Log = InSection(Of AS_GSCGoalsUC)("Goals",
@@ -83,14 +83,12 @@ Public Class GoalSeekTests
                 UC.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
             End Sub)
         Assert.That(Log.Failure, [Is].Null)
-        Assert.That({GSCManager.NumAppliedUniqueVariables(True), GSCManager.NumAppliedGoals(True)}, [Is].EqualTo({1, 1}))
-        LastProgress = Nothing
-        Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "GoalSeek" & Guid.NewGuid().ToString("N") & ".aro")
-        Log = RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
-        Assert.That(Log.Failure, [Is].Null)
-        Assert.That(LastProgress, Does.StartWith("Convergence Failed: ").And.EndWith(" | Error running the continuous sizing problem in WK dimension. Contact support for assistance."))
-        Assert.That(FORMSolutionProgress Is Nothing OrElse Not FORMSolutionProgress.Visible)
-        Assert.That(FORMMDI.Enabled, [Is].True, "the main window answers again")
+        RunToCompletion("GoalSeek")
+        Dim Shown = Function(Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, Col As Integer) Double.Parse(CStr(Grid.TextMatrix(1, Col)), Globalization.CultureInfo.InvariantCulture)
+        ' The variable's Value and the goal's Actual Goal Value.
+        Assert.That(Shown(FORMOutput.GRD_GSCVariables, 4), [Is].EqualTo(96.17).Within(0.5).Percent)
+        Assert.That(Shown(FORMOutput.GRD_GSCGoals, 7), [Is].EqualTo(2).Within(0.5).Percent)
+        Assert.That(MessageManager.GetAllMessages(), [Is].Empty)
     End Sub
 
 End Class

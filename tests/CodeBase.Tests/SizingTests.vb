@@ -76,12 +76,20 @@ Public Class SizingTests
                     [Is].EqualTo({CInt(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelCostDB)}))
     End Sub
 
-    ' Issue 47: Perform Sizing set up on the sizing window's pages as a user does it (P1 of the shipped
-    ' steel; pipe weight; P1 sized, from a candidate set of the steel's Sch 40 sizes; continuous
-    ' sizing) reaches the optimiser, whose stand-in answers that it could not run: the run ends
-    ' through the program's own error path with its message, and the progress window closes.
-    <Test>
-    Public Sub PerformSizingRunEndsWithTheProgramsOptimiserMessage()
+    ' Clicks a cell of a grid as the mouse does.
+    Private Shared Sub ClickCell(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal Row As Integer, ByVal Col As Integer)
+        Dim Cell As Drawing.Rectangle = Grid.GetCellRect(Row, Col)
+        For Each Name In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid,
+                {New MouseEventArgs(If(Name = "OnMouseMove", MouseButtons.None, MouseButtons.Left), 1, Cell.Left + Cell.Width \ 2, Cell.Top + Cell.Height \ 2, 0)})
+        Next
+    End Sub
+
+    ' Issues 47, 54: Perform Sizing set up on the sizing window's pages as a user does it (P1 of the
+    ' shipped steel, 4 in Sch 40; pipe weight; P1 sized from a candidate set of the steel's Sch 40
+    ' sizes; a design requirement on P1, mass flow at least 2 lbm/s; continuous or discrete sizing),
+    ' then Analysis > Run; returns the run's log.
+    Private Function SizeP1ForAFlowOf2(ByVal Discrete As Boolean) As DialogLog
         Dim Api = NewAirModel()
         AddAssignedPressure(Api, 1, 100, 200, "100")
         AddAssignedPressure(Api, 2, 500, 200, "90")
@@ -133,24 +141,87 @@ Public Class SizingTests
                                  Sets.BTN_Select_All.PerformClick()
                                  GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Sets.mCandSetList,
                                      {New ToolStripItemClickedEventArgs(Sets.mCandSetList.Items.Cast(Of ToolStripItem).Single(Function(I) I.Text = "Candidate Set 1"))})
-                                 ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelSizingMethod)
-                                 CType(ShownPage(), SizingMethod_UC).OPT_Continuous.PerformClick()
-                                 ' Back to the first step, where the window opens again for later tests.
-                                 ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                                 ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelDesignRequirements)
                              End Sub)
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(PipeObj(1).PipeSizeRangeName, [Is].EqualTo("Candidate Set 1"))
 
+        Dim Requirements = CType(ShownPage(), SizingDesignRequirements_UC)
+        Log = RunWithDialogs(Sub() Requirements.BTN_NewDR.PerformClick(),
+            Function(F)
+                If Not TypeOf F Is General_Textbox_Form Then Return False
+                CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        ' The requirement's row: its parameter, minimum and units picked from their cells' lists
+        ' (the parameter's cell clicked twice, whose mouse-down notes the parameter it replaces),
+        ' its value typed; then its box in P1's row of the application grid, all rows shown.
+        Log = RunWithDialogs(Sub()
+                                 Dim Grid = Requirements.GRD_DesignRequirements
+                                 For Each Choice In {({"2", "Mass Flow Rate"}), ({"4", "Minimum"}), ({"6", "lbm/sec"})}
+                                     If Choice(0) = "2" Then
+                                         ClickCell(Grid, 1, 2)
+                                         ClickCell(Grid, 1, 2)
+                                     Else
+                                         Grid.StartEditing(1, CInt(Choice(0)))
+                                     End If
+                                     Requirements.CMB_DesignReqEditor.SelectedIndex = Requirements.CMB_DesignReqEditor.FindStringExact(Choice(1))
+                                     GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Requirements.CMB_DesignReqEditor, {EventArgs.Empty})
+                                     Grid.FinishEditing(False)
+                                 Next
+                                 Grid.StartEditing(1, 5)
+                                 Grid.Controls.OfType(Of TextBox)().Single(Function(Box) Box.Visible).Text = "2"
+                                 Grid.FinishEditing(False)
+                                 Requirements.OPT_DisplayDRApplication_All.PerformClick()
+                                 Dim Application = Requirements.GRD_DesignReqApplication
+                                 ClickCell(Application, Enumerable.Range(1, Application.Rows - 1).Single(Function(Row) CInt(Application.RowData(Row)) = 1), 1)
+                                 ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelSizingMethod)
+                                 If Discrete Then
+                                     CType(ShownPage(), SizingMethod_UC).OPT_Discrete.PerformClick()
+                                 Else
+                                     CType(ShownPage(), SizingMethod_UC).OPT_Continuous.PerformClick()
+                                 End If
+                                 ' Back to the first step, where the window opens again for later tests.
+                                 ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                             End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(PipeObj(1).NumConstraints, [Is].EqualTo(1))
+        With PipeConstraints.ConstraintSet(1)
+            Assert.That({.NumConstraintParams, .ConstraintValue(1), .ConstraintUnits(1)}, [Is].EqualTo({1, 2, "lbm/sec"}))
+        End With
+
         LastProgress = Nothing
         Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "Sizing" & Guid.NewGuid().ToString("N") & ".aro")
-        Log = RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
+        Return RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
+    End Function
+
+    ' Issue 54 (3): continuous sizing meets the requirement at the least weight: P1's inner
+    ' diameter 3.627 in (by hand: isothermal Darcy-Weisbach with Colebrook), its flow 2 lbm/s
+    ' within the requirement's tolerance, its weight below the 10,801 lbm of the 4 in start
+    ' (1000 ft of 4 inch Sch 40 steel at 490 lbm/ft3).
+    <Test>
+    Public Sub ContinuousSizingMeetsTheDesignRequirement()
+        Dim Log = SizeP1ForAFlowOf2(False)
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(Log.Messages, [Is].Empty)
-        ' 1000 ft of 4 inch Sch 40 steel at 490 lbm/ft3 weighs 10,801 lbm.
-        Assert.That(LastProgress, Does.StartWith("Convergence Failed: ").And.Contain("Cost of initial design is 10,801 (lbm)").And.EndWith(
-                    " | Performing continuous sizing... | Error running the continuous sizing problem in WK dimension. Contact support for assistance."))
-        Assert.That(FORMSolutionProgress Is Nothing OrElse Not FORMSolutionProgress.Visible)
-        Assert.That(FORMMDI.Enabled, [Is].True, "the main window answers again")
+        Assert.That(LastProgress, Does.StartWith("Solution Progress - Continuous Sizing Complete: ").And.Contain("Cost of initial design is 10,801 (lbm)"))
+        Assert.That(PipeObj(1).IDFeet(diaChangeEnum.diaSolver) * 12, [Is].EqualTo(3.627).Within(0.5).Percent)
+        Assert.That(OutputValue(New AFTAPI.AFTAPIService().AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].EqualTo(2).Within(0.5).Percent)
+        Assert.That(Double.Parse(GetBestObjective(1), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture), [Is].LessThan(10801))
+        NewModelClearingOutput()
+    End Sub
+
+    ' Issue 54 (4): discrete sizing gives P1 the smallest Sch 40 size of the set that passes
+    ' 2 lbm/s: 4 in, 2.629 lbm/s by hand (the set's next size down, 2 in, passes far less).
+    <Test>
+    Public Sub DiscreteSizingTakesTheSmallestSizeThatMeetsTheRequirement()
+        Dim Log = SizeP1ForAFlowOf2(True)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(LastProgress, Does.StartWith("Solution Progress - Discrete Sizing Complete: ").And.Contain("Performing discrete sizing..."))
+        Assert.That(PipeObj(1).SolverSize & " " & PipeObj(1).SolverMaterialType, [Is].EqualTo("4 inch Sch 40"))
+        Assert.That(OutputValue(New AFTAPI.AFTAPIService().AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].EqualTo(2.629).Within(0.5).Percent)
         NewModelClearingOutput()
     End Sub
 
