@@ -466,12 +466,14 @@ Partial Friend Class GraphData_Form
 
 		' This extra check runs only when the tab passed. XTS data graphs fail if tab_XTS is
 		' hidden. For other graph types, and when DataGraphSet is Nothing, the result is left as
-		' it is.
+		' it is. The graph checked is the one being made (the form's usage type, set by the page
+		' shown or the graph loaded); DataGraphSet still holds the last graph made until
+		' GraphParamsSave.
 		If Not VarError Then
 			If DataGraphSet Is Nothing Then 'not an error)
-			ElseIf (DataGraphSet.GraphType = formusageEnum.formusageTransientXTSData) And Not tab_XTS.PageVisible Then
+			ElseIf (mFormUsageType = formusageEnum.formusageTransientXTSData) And Not tab_XTS.PageVisible Then
 				VarError = True
-			ElseIf Not (DataGraphSet.GraphType = formusageEnum.formusageTransientXTSData) Then
+			ElseIf Not (mFormUsageType = formusageEnum.formusageTransientXTSData) Then
 				VarError = False
 			End If
 		End If

@@ -355,6 +355,9 @@ Partial Module Graphics
 
 
             ClearOutputDependentWindows()
+            ' With the output gone, Graph Results' data panel is unloaded, so the next output's
+            ' model fills its lists again (as ClearGraphs does at start).
+            FORMGraphData.ReInit(True)
 
             ' reset status to editable and wksp to modified
             If ResetStatusAndWksp Then SolveMod.SetModelStatus(CalledFromStart, , True)

@@ -93,4 +93,34 @@ Public Class WorkspacePanelTests
         Assert.That(Dark, [Is].GreaterThan(500))
     End Sub
 
+    ' Issue 57: after a two-pipe model's run and its Graph Results, File > New and a run of J1 100
+    ' psia, P7 1000 ft, J2 90 psia: Graph Results' profile list offers P7 alone, and the static
+    ' pressure along P7 runs from the one-pipe run's 99.81 to 89.79 psia.
+    <Test>
+    Public Sub GraphResultsListsTheNewModelsPipesAfterFileNew()
+        Dim ProfilePipes = Function()
+                               Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Window_GraphResults.PerformClick())
+                               Assert.That(Log.Failure, [Is].Null)
+                               Return FORMGraphData.chklst_ProfilePipes.Items.Cast(Of AFTListItem).Select(Function(I) I.Name.Split(ControlChars.Tab)(0)).ToArray()
+                           End Function
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        AddAssignedPressure(Api, 3, 700, 200, "90")
+        AddPipe(Api, 1, 1, 2, "300")
+        AddPipe(Api, 2, 2, 3, "300")
+        RunToCompletion("ModelA")
+        Assert.That(ProfilePipes(), [Is].EqualTo({"1", "2"}))
+        NewModelClearingOutput()
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 7, 1, 2, "1000")
+        RunToCompletion("ModelB")
+        Assert.That(ProfilePipes(), [Is].EqualTo({"7"}))
+        Dim Profile = ShowProfile("Pressure Static", False).Series.Cast(Of DevExpress.XtraCharts.Series).Single().Points.Cast(Of DevExpress.XtraCharts.SeriesPoint)
+        Assert.That(Profile.First().Values(0), [Is].EqualTo(99.81).Within(0.5).Percent)
+        Assert.That(Profile.Last().Values(0), [Is].EqualTo(89.79).Within(0.5).Percent)
+    End Sub
+
 End Class
