@@ -11,10 +11,14 @@ Imports System.Windows.Forms
 Public Class GoalSeekTests
 
     Private OldGSC As Boolean
+    Private Uncaught As Exception
+    Private ReadOnly OnError As Threading.ThreadExceptionEventHandler = Sub(o, e) If Uncaught Is Nothing Then Uncaught = e.Exception
 
     <SetUp>
     Public Sub OnePipeAirModelWithGoalSeek()
         Dim Api = NewAirModel()
+        Uncaught = Nothing
+        AddHandler Application.ThreadException, OnError
         OldGSC = GSCEnabled
         GSCEnabled = True
         AddAssignedPressure(Api, 1, 100, 200, "100")
@@ -30,6 +34,7 @@ Public Class GoalSeekTests
         NewModelClearingOutput()
         FORMMDI.gscAccess = gscAccessEnum.gscAccessIgnore
         GSCEnabled = OldGSC
+        RemoveHandler Application.ThreadException, OnError
     End Sub
 
     ' Analysis > Analysis Setup, the section whose header reads Header, the job done in its panel,
@@ -89,6 +94,7 @@ Public Class GoalSeekTests
         Assert.That(Shown(FORMOutput.GRD_GSCVariables, 4), [Is].EqualTo(96.17).Within(0.5).Percent)
         Assert.That(Shown(FORMOutput.GRD_GSCGoals, 7), [Is].EqualTo(2).Within(0.5).Percent)
         Assert.That(MessageManager.GetAllMessages(), [Is].Empty)
+        Assert.That(Uncaught, [Is].Null)
     End Sub
 
 End Class
