@@ -117,64 +117,74 @@ Public Module VisualDOC
         End Function
     End Class
 
+    ' The search of DOT, ALLDOT and DOC, round by round: each variable in turn is moved one step up,
+    ' then down (Moved gives the point, or Nothing where the variable can't move so); the first point
+    ' that betters what was solved is kept and the next round starts from it. After a round with no
+    ' move, Stuck says whether to go on. It ends at the best feasible point solved.
+    Private Iterator Function Search(ByVal X() As Double, ByVal Solved As Record, ByVal MaxRounds As Integer, ByVal Moved As Func(Of Double(), Integer, Integer, Double()), ByVal Stuck As Func(Of Boolean)) As IEnumerable(Of Integer)
+        For Round = 1 To MaxRounds
+            Dim Better As Boolean = False
+            For i = 0 To X.Length - 1
+                For Each Sign In {1, -1}
+                    Dim Trial = Moved(X, i, Sign)
+                    If Trial Is Nothing Then Continue For
+                    Point = Trial
+                    Yield 1
+                    Better = Solved.Better(Trial)
+                    If Better Then X = Trial : Exit For
+                Next
+                If Better Then Exit For
+            Next
+            If Not Better AndAlso Not Stuck() Then Exit For
+        Next
+        Point = If(Solved.BestFeasible, X)
+    End Function
+
+    ' Steps of a share of each variable's scale, within its bounds, halved after a round with no move.
     Private Iterator Function Compass(ByVal X() As Double, ByVal XL() As Double, ByVal XU() As Double, ByVal MaxRounds As Integer) As IEnumerable(Of Integer)
         Dim Scale = X.Select(Function(V, i) If(V <> 0, Math.Abs(V), If(XU(i) - XL(i) < 1.0E+29, XU(i) - XL(i), 1))).ToArray()
         Dim Solved As New Record
         Solved.Better(X)
         Dim Size As Double = FirstStep
-        For Round = 1 To MaxRounds
-            Dim Moved As Boolean = False
-            For i = 0 To X.Length - 1
-                For Each Sign In {1, -1}
-                    Dim Trial = CType(X.Clone(), Double())
-                    Trial(i) = Math.Min(Math.Max(X(i) + Sign * Size * Scale(i), XL(i)), XU(i))
-                    If Trial(i) = X(i) Then Continue For
-                    Point = Trial
-                    Yield 1
-                    Moved = Solved.Better(Trial)
-                    If Moved Then X = Trial : Exit For
-                Next
-                If Moved Then Exit For
-            Next
-            If Not Moved Then
-                Size /= 2
-                If Size < LastStep Then Exit For
-            End If
+        For Each S In Search(X, Solved, MaxRounds,
+                Function(From, i, Sign)
+                    Dim Trial = CType(From.Clone(), Double())
+                    Trial(i) = Math.Min(Math.Max(From(i) + Sign * Size * Scale(i), XL(i)), XU(i))
+                    Return If(Trial(i) = From(i), Nothing, Trial)
+                End Function,
+                Function()
+                    Size /= 2
+                    Return Size >= LastStep
+                End Function)
+            Yield S
         Next
-        Point = If(Solved.BestFeasible, X)
     End Function
 
+    ' Steps of one candidate value, from the values nearest X; ends after a round with no move.
     Private Iterator Function Discrete(ByVal X() As Double, ByVal Values()() As Double, ByVal MaxRounds As Integer, ByVal Mark As Integer) As IEnumerable(Of Integer)
         Dim Solved As New Record
-        Dim At(X.Length - 1) As Integer
         For i = 0 To X.Length - 1
             If Values IsNot Nothing AndAlso Values(i) IsNot Nothing Then
                 Dim Near As Double = X(i)
-                At(i) = Array.IndexOf(Values(i), Values(i).OrderBy(Function(V) Math.Abs(V - Near)).First())
-                X(i) = Values(i)(At(i))
+                X(i) = Values(i).OrderBy(Function(V) Math.Abs(V - Near)).First()
             End If
         Next
         Point = X
         StepMark = Mark
         Yield 1
         Solved.Better(X)
-        For Round = 1 To MaxRounds
-            Dim Moved As Boolean = False
-            For i = 0 To X.Length - 1
-                For Each Sign In {1, -1}
-                    If Values Is Nothing OrElse Values(i) Is Nothing OrElse At(i) + Sign < 0 OrElse At(i) + Sign >= Values(i).Length Then Continue For
-                    Dim Trial = CType(X.Clone(), Double())
-                    Trial(i) = Values(i)(At(i) + Sign)
-                    Point = Trial
-                    Yield 1
-                    Moved = Solved.Better(Trial)
-                    If Moved Then X = Trial : At(i) += Sign : Exit For
-                Next
-                If Moved Then Exit For
-            Next
-            If Not Moved Then Exit For
+        For Each S In Search(X, Solved, MaxRounds,
+                Function(From, i, Sign)
+                    If Values Is Nothing OrElse Values(i) Is Nothing Then Return Nothing
+                    Dim Index As Integer = Array.IndexOf(Values(i), From(i)) + Sign
+                    If Index < 0 OrElse Index >= Values(i).Length Then Return Nothing
+                    Dim Trial = CType(From.Clone(), Double())
+                    Trial(i) = Values(i)(Index)
+                    Return Trial
+                End Function,
+                Function() False)
+            Yield S
         Next
-        Point = If(Solved.BestFeasible, X)
     End Function
 
     ' ALLDOT: the compass search, then with a discrete table a solve at its best point and the
