@@ -195,6 +195,8 @@ Public Class ImportExportTests
             "1,Test Steel,2 inch,STD,2.067,inches", "1,Test Steel,2 inch,XS,1.939,inches"})
         Dim Material As String = Nothing, FirstSize As String = Nothing, FirstType As String = Nothing
         Dim Stage As Integer = 0
+        ' Browse is clicked once: a tick can come while the picked file's dialog is still closing.
+        Dim Browsed As Boolean = False
         Dim Messages As New List(Of String)
         Dim Failure As Exception = Nothing
         ' Mono does not tick a timer again while its handler runs, so each button that opens a
@@ -230,7 +232,8 @@ Public Class ImportExportTests
                             Click(CostForm.BTN_MaterialExport)
                             Stage = 4
                             Click(CostForm.BTN_Close)
-                        ElseIf TypeOf F Is DBSelect_Form AndAlso Stage = 1 Then
+                        ElseIf TypeOf F Is DBSelect_Form AndAlso Stage = 1 AndAlso Not Browsed Then
+                            Browsed = True
                             Click(CType(F, DBSelect_Form).BTN_Browse)
                         ElseIf F.GetType().Name = "DialogForm" AndAlso Stage = 1 Then
                             AnswerShownFileDialog(F, Library)
