@@ -78,6 +78,11 @@ Public Class SizingTests
 
     ' Clicks a cell of a grid as the mouse does.
     Private Shared Sub ClickCell(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal Row As Integer, ByVal Col As Integer)
+        ' A user clicks a grid once it is drawn: on a busy machine the window's layout comes later.
+        Dim Until As Date = Now.AddSeconds(30)
+        While Grid.ClientSize.Height = 0 AndAlso Now < Until
+            Application.DoEvents()
+        End While
         Dim Cell As Drawing.Rectangle = Grid.GetCellRect(Row, Col)
         For Each Name In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
             GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid,

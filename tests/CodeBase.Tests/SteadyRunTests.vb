@@ -167,8 +167,9 @@ Friend Module SolverStart
                    If Progress Is Nothing Then Return False
                    Dim Poll As New Timer With {.Interval = 200}
                    AddHandler Poll.Tick, Sub()
-                                             ' The title ends in "..." while the solver runs.
-                                             If Progress.Text.EndsWith("...") Then Exit Sub
+                                             ' The title ends in "..." while the solver runs; a sizing run titles
+                                             ' itself complete before it writes its output file, which it closes last.
+                                             If Progress.Text.EndsWith("...") OrElse TransOutFile.FileIsOpen Then Exit Sub
                                              Poll.Stop()
                                              Poll.Dispose()
                                              LastProgress = Progress.Text & ": " & String.Join(" | ", Progress.LST_Message.Items.Cast(Of Object))
