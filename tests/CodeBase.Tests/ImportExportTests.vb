@@ -265,9 +265,21 @@ Public Class ImportExportTests
         Dim Ticker As New Timer With {.Interval = 200}
         AddHandler Ticker.Tick, Tick
         Ticker.Start()
+        ' Mono at times fires no timer in the column window's modal loop; a tick posted to the
+        ' window's thread each second is run by that loop all the same.
+        Dim Done As Boolean = False
+        Dim Poster As New Threading.Thread(
+            Sub()
+                While Not Done
+                    Threading.Thread.Sleep(1000)
+                    If Not Done Then FORMMDI.BeginInvoke(New Action(Sub() If Not Done Then Tick(Nothing, EventArgs.Empty)))
+                End While
+            End Sub) With {.IsBackground = True}
+        Poster.Start()
         Try
             FORMMDI.MNU_DatabaseCostDatabaseCreate()
         Finally
+            Done = True
             Ticker.Stop()
             Ticker.Dispose()
         End Try
