@@ -199,7 +199,7 @@ Public Class ImportExportTests
         Dim Browsed As Boolean = False
         Dim Messages As New List(Of String)
         Dim Failure As Exception = Nothing
-        Dim Ticks As Integer = 0
+        Dim GiveUp As Date = Now.AddMinutes(1)
         ' Mono does not tick a timer again while its handler runs, so each button that opens a
         ' modal window gets a new ticker for the time it is open.
         Dim Tick As EventHandler = Nothing
@@ -219,8 +219,7 @@ Public Class ImportExportTests
             Sub(Sender, E)
                 Try
                     ' A job still open after a minute fails with its stage and windows, so it never hangs.
-                    Ticks += 1
-                    If Ticks > 300 Then Throw New TimeoutException("stage " & Stage & ": " & String.Join(", ", Application.OpenForms.Cast(Of Form).Where(Function(F) F.Visible).Select(Function(F) F.GetType().Name & " " & F.Text)))
+                    If Now > GiveUp Then Throw New TimeoutException("stage " & Stage & ": " & String.Join(", ", Application.OpenForms.Cast(Of Form).Where(Function(F) F.Visible).Select(Function(F) F.GetType().Name & " " & F.Text)))
                     For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
                         If Not F.Visible Then Continue For
                         If TypeOf F Is DBCreate_Cost_Form AndAlso Stage = 0 Then
