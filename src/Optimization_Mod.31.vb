@@ -58,6 +58,10 @@ Partial Module Optimization_Mod
                 "larger than this fraction of the requirement. This allows some " &
                 "violation of design requirements for numeric stability. It " &
                 "should not be modified to attain flexibility in the sizing solution.")
+            ' 0.003: the default ResetDefaults gives the GA's and PS's twins of this tolerance
+            ' (Optimization_Mod.14.vb:384-386, with a DOT line beside them), none of which lands:
+            ' ResetDefaults stops at its first line (DOTCtrlEPS, past this array).
+            DOTCtrlData(6).ParamVal = 0.003
             DOTCtrlData(7) = New OptCtrlInfo(3,
                 ParamTypeEnum.ParamIsReal, "Absolute Objective Convergence", "This value is multiplied by the " &
                 "initial value of the objective, with the result being used as " &

@@ -92,9 +92,9 @@ Public Class SizingTests
 
     ' Issues 47, 54: Perform Sizing set up on the sizing window's pages as a user does it (P1 of the
     ' shipped steel, 4 in Sch 40; pipe weight; P1 sized from a candidate set of the steel's Sch 40
-    ' sizes; a design requirement on P1, mass flow at least 2 lbm/s; continuous or discrete sizing),
-    ' then Analysis > Run; returns the run's log.
-    Private Function SizeP1ForAFlowOf2(ByVal Discrete As Boolean) As DialogLog
+    ' sizes; a design requirement on P1, mass flow at least Flow lbm/s; continuous or discrete
+    ' sizing), then Analysis > Run; returns the run's log.
+    Private Function SizeP1ForAFlowOf(ByVal Flow As Integer, ByVal Discrete As Boolean) As DialogLog
         Dim Api = NewAirModel()
         AddAssignedPressure(Api, 1, 100, 200, "100")
         AddAssignedPressure(Api, 2, 500, 200, "90")
@@ -176,7 +176,7 @@ Public Class SizingTests
                                      Grid.FinishEditing(False)
                                  Next
                                  Grid.StartEditing(1, 5)
-                                 Grid.Controls.OfType(Of TextBox)().Single(Function(Box) Box.Visible).Text = "2"
+                                 Grid.Controls.OfType(Of TextBox)().Single(Function(Box) Box.Visible).Text = CStr(Flow)
                                  Grid.FinishEditing(False)
                                  Requirements.OPT_DisplayDRApplication_All.PerformClick()
                                  Dim Application = Requirements.GRD_DesignReqApplication
@@ -193,7 +193,7 @@ Public Class SizingTests
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(PipeObj(1).NumConstraints, [Is].EqualTo(1))
         With PipeConstraints.ConstraintSet(1)
-            Assert.That({.NumConstraintParams, .ConstraintValue(1), .ConstraintUnits(1)}, [Is].EqualTo({1, 2, "lbm/sec"}))
+            Assert.That({.NumConstraintParams, .ConstraintValue(1), .ConstraintUnits(1)}, [Is].EqualTo({1, Flow, "lbm/sec"}))
         End With
 
         LastProgress = Nothing
@@ -201,19 +201,20 @@ Public Class SizingTests
         Return RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
     End Function
 
-    ' Issue 54 (3): continuous sizing meets the requirement at the least weight: P1's inner
-    ' diameter 3.627 in (by hand: isothermal Darcy-Weisbach with Colebrook), its flow 2 lbm/s
-    ' within the requirement's tolerance, its weight below the 10,801 lbm of the 4 in start
-    ' (1000 ft of 4 inch Sch 40 steel at 490 lbm/ft3).
+    ' Issues 54 (3), 61: continuous sizing meets the requirement at the least weight: for 3 lbm/s
+    ' P1's inner diameter 4.234 in (by hand: isothermal Darcy-Weisbach with Colebrook), its flow
+    ' 3 lbm/s within the violated-requirement tolerance (0.003, 1 % over it allowed), its weight
+    ' above the 10,801 lbm of the 4 in start (1000 ft of 4 inch Sch 40 steel at 490 lbm/ft3),
+    ' which passes 2.63 lbm/s.
     <Test>
     Public Sub ContinuousSizingMeetsTheDesignRequirement()
-        Dim Log = SizeP1ForAFlowOf2(False)
+        Dim Log = SizeP1ForAFlowOf(3, False)
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(Log.Messages, [Is].Empty)
         Assert.That(LastProgress, Does.StartWith("Solution Progress - Continuous Sizing Complete: ").And.Contain("Cost of initial design is 10,801 (lbm)"))
-        Assert.That(PipeObj(1).IDFeet(diaChangeEnum.diaSolver) * 12, [Is].EqualTo(3.627).Within(0.5).Percent)
-        Assert.That(OutputValue(New AFTAPI.AFTAPIService().AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].EqualTo(2).Within(0.5).Percent)
-        Assert.That(Double.Parse(GetBestObjective(1), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture), [Is].LessThan(10801))
+        Assert.That(PipeObj(1).IDFeet(diaChangeEnum.diaSolver) * 12, [Is].EqualTo(4.234).Within(0.5).Percent)
+        Assert.That(OutputValue(New AFTAPI.AFTAPIService().AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].GreaterThanOrEqualTo(3 * (1 - 0.003 * 1.01)))
+        Assert.That(Double.Parse(GetBestObjective(1), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture), [Is].GreaterThan(10801))
         NewModelClearingOutput()
     End Sub
 
@@ -221,7 +222,7 @@ Public Class SizingTests
     ' 2 lbm/s: 4 in, 2.629 lbm/s by hand (the set's next size down, 2 in, passes far less).
     <Test>
     Public Sub DiscreteSizingTakesTheSmallestSizeThatMeetsTheRequirement()
-        Dim Log = SizeP1ForAFlowOf2(True)
+        Dim Log = SizeP1ForAFlowOf(2, True)
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(Log.Messages, [Is].Empty)
         Assert.That(LastProgress, Does.StartWith("Solution Progress - Discrete Sizing Complete: ").And.Contain("Performing discrete sizing..."))
