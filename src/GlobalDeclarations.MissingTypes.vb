@@ -202,7 +202,9 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in SolveMod.78.vb.</summary>
     Public Enum flowPosEnum
-        Outflow
+        ' JFlowKnown.Position: "0-Inflow; 1-Outflow" (AssignedFlow.vb:32); the window stores 1 for
+        ' outflow (AssignedFlow_Form.5.vb:50), as PosOutflow (UndeclaredConstants.vb:48).
+        Outflow = 1
     End Enum
     ''' <summary>Used in SolveMod.85.VB.</summary>
     Public Enum FlowStateType

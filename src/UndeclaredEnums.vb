@@ -7076,7 +7076,9 @@ End Enum
 
 ''' <summary>Used in SOLVMOD2.18.vb.</summary>
 Public Enum PositionType
-    Out
+    ' JFlowKnown.Position: "0-Inflow; 1-Outflow" (AssignedFlow.vb:32); the window stores 1 for
+    ' outflow (AssignedFlow_Form.5.vb:50), as PosOutflow (UndeclaredConstants.vb:48).
+    Out = 1
 End Enum
 
 ''' <summary>Used in Pipe_Cls.25.vb.</summary>

@@ -122,4 +122,98 @@ Public Class NetworkRunTests
         End Try
     End Sub
 
+    ' Issue 60: a transient run (XTS, as above) of J1, an assigned flow set in its window (2 lbm/s of
+    ' air at 70 deg. F, Inflow; transient Relative against time: 100 % to 1 s, rising to 150 % at
+    ' 3 s) -> P1 (1000 ft) -> J2 90 psia, 0 to 5 s in steps of 0.5 s. By hand (isothermal
+    ' Darcy-Weisbach with Colebrook, f 0.0172 and 0.0169): J1 96.2 psia stagnation at 2 lbm/s,
+    ' 103.2 psia at 3 lbm/s. P1's flow and J1's pressure on Graph Results' XTS page stay those of an
+    ' inflow (an Outflow member of 0 took the inflow for an outflow: -3 lbm/s, J1 falling to 74 psia).
+    <Test>
+    Public Sub TransientAssignedInflowStaysInflow()
+        Api = NewAirModel()
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.FLOW_KNOWN, 1, 100, 200), [Is].Empty)
+            AddAssignedPressure(Api, 2, 500, 200, "90")
+            AddPipe(Api, 1, 1, 2, "1000")
+            FORMMDI.tb_Analysis_Transient.PerformClick()
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_TransientControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    Dim UC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_TransientDurationUC_Fathom)().First()
+                    UC.TXT_StartTime.Text = "0"
+                    UC.TXT_StopTime.Text = "5"
+                    UC.TXT_TimeStepSize.Text = "0.5"
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(1)
+            Dim Cancel As Boolean
+            Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+                Function(F)
+                    Dim J = TryCast(F, AssignedFlow_Form)
+                    If J Is Nothing Then Return False
+                    AnswerNested(Sub()
+                                     J.cTXT_Elevation.Text = "0"
+                                     J.CMB_Fluid.SelectedIndex = 0
+                                     J.OPT_Flow_Mass.Checked = True
+                                     Assert.That(Change_ComboBox_ListIndex(J.CMB_FlowUnits, "lbm/sec"), [Is].True)
+                                     TypeInto(J.TXT_Flow, "2")
+                                     J.OPT_Location_Inflow.Checked = True
+                                     Assert.That(Change_ComboBox_ListIndex(J.CMB_TemperatureUnits, "deg. F"), [Is].True)
+                                     TypeInto(J.TXT_Temperature, "70")
+                                     J.OPT_AbsoluteTransient_Relative.Checked = True
+                                     J.OPT_StartTransient_Time.Checked = True
+                                     Dim Rows = {({"0", "100", "100"}), ({"1", "100", "100"}), ({"3", "150", "100"})}
+                                     With J.GRD_TransientData_FirstTransient
+                                         If .Rows < 4 Then .Rows = 4
+                                         For R = 0 To 2
+                                             For C = 0 To 2
+                                                 .TextMatrix(R + 1, C + 1) = Rows(R)(C)
+                                             Next
+                                         Next
+                                     End With
+                                     J.BTN_OK.PerformClick()
+                                 End Sub)
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Log.Messages, [Is].Empty)
+            RunToCompletion("TransientAssignedFlow")
+            ' Graph Results, XTS page: one object of a type, one parameter against time.
+            Dim Curve = Function(ObjType As ComponentData.objtypesEnum, Parameter As String) As Dictionary(Of Double, Double)
+                            Dim Points As New Dictionary(Of Double, Double)
+                            Log = RunWithDialogs(Sub()
+                                                     FORMMDI.SetActiveForm(FormGraphTabber)
+                                                     With FORMGraphData
+                                                         .tab_Specs.SelectedTabPage = .tab_XTS
+                                                         .cmb_XTSTypes.SelectedIndex = .cmb_XTSTypes.RENVEVIAListGetIndex(ObjType)
+                                                         .chklst_XTSObjects.SetItemChecked(.chklst_XTSObjects.RENVEVIAListGetIndex(1), True)
+                                                         Dim Par = .cmb_XTSParameterY.Items.Cast(Of AFTListItem)().First(Function(It) It.Name = Parameter).Value
+                                                         For Each Node As DevExpress.XtraTreeList.Nodes.TreeListNode In .tvw_XTSParameters.tvw_Params.Nodes
+                                                             Node.SetValue(.tvw_XTSParameters.clParameter, Par)
+                                                         Next
+                                                         Assert.That(.GenerateNewGraph(True), [Is].True, String.Join(" | ", FORMGraph.ErrorMessages.Cast(Of Object)))
+                                                         .chklst_XTSObjects.SetItemChecked(.chklst_XTSObjects.RENVEVIAListGetIndex(1), False) ' as found, for the next graph
+                                                     End With
+                                                 End Sub, Nothing)
+                            Assert.That(Log.Messages, [Is].Empty)
+                            For Each P As DevExpress.XtraCharts.SeriesPoint In FORMGraph.GetGraphs()(0).GRA_Data.Series(0).Points
+                                Points(P.NumericalArgument) = P.Values(0)
+                            Next
+                            Return Points
+                        End Function
+            Dim Flow = Curve(ComponentData.objtypesEnum.objtypePipeTransient, "Mass Flow Rate")
+            Assert.That({Flow(0), Flow(0.5), Flow(1)}, [Is].All.EqualTo(2).Within(0.1).Percent, "lbm/s in P1 to 1 s")
+            Assert.That(Flow(5), [Is].EqualTo(3).Within(1).Percent, "lbm/s in P1 at 5 s")
+            Dim Pressure = Curve(ComponentData.objtypesEnum.objtypeJctTransient, "Pressure Stagnation Inlet")
+            Assert.That(Pressure(0), [Is].EqualTo(96.2).Within(1).Percent, "psia at J1 at 0 s")
+            Assert.That(Pressure(5), [Is].EqualTo(103.2).Within(1).Percent, "psia at J1 at 5 s")
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
 End Class
