@@ -200,6 +200,7 @@ Public Class NetworkRunTests
                                                      End With
                                                  End Sub, Nothing)
                             Assert.That(Log.Messages, [Is].Empty)
+                            Assert.That(Log.Shown.OfType(Of General_RadioButtons_Form), [Is].Empty, "a unit conversion window")
                             For Each P As DevExpress.XtraCharts.SeriesPoint In FORMGraph.GetGraphs()(0).GRA_Data.Series(0).Points
                                 Points(P.NumericalArgument) = P.Values(0)
                             Next
@@ -211,6 +212,10 @@ Public Class NetworkRunTests
             Dim Pressure = Curve(ComponentData.objtypesEnum.objtypeJctTransient, "Pressure Stagnation Inlet")
             Assert.That(Pressure(0), [Is].EqualTo(96.2).Within(1).Percent, "psia at J1 at 0 s")
             Assert.That(Pressure(5), [Is].EqualTo(103.2).Within(1).Percent, "psia at J1 at 5 s")
+            ' J1's own net flow, graphed in the parameter's preferred units (the row was given none).
+            Dim Net = Curve(ComponentData.objtypesEnum.objtypeJctTransient, "Mass Flow Rate Net At Junction")
+            Assert.That(FORMGraphData.tvw_XTSParameters.GetGraphs(True)(0).Y1Units, [Is].EqualTo("lbm/sec"))
+            Assert.That({Math.Abs(Net(0)), Net(5) / Net(0)}, [Is].EqualTo({2, 1.5}).Within(1).Percent, "J1's net lbm/s at 0 s and its rise to 5 s")
         Finally
             XTSEnabled = OldXTS
         End Try

@@ -162,7 +162,7 @@ Namespace DevExpress.XtraTreeList.Nodes
                 Dim pd As PropertyDescriptor = If(String.IsNullOrEmpty(field), Nothing, Global.DevExpress.XtraTreeList.TreeList.FindProperty(DataRecord, field))
                 If pd IsNot Nothing AndAlso Not pd.IsReadOnly Then
                     pd.SetValue(DataRecord, value)
-                    _owner?.Invalidate()
+                    _owner?.OnNodeValueSet(Me, col, value)
                     Return
                 End If
             End If
@@ -179,7 +179,7 @@ Namespace DevExpress.XtraTreeList.Nodes
                 _values.Add(Nothing)
             End While
             _values(index) = value
-            _owner?.OnNodeValueSet(Me)
+            _owner?.OnNodeValueSet(Me, col, value)
         End Sub
 
         ''' <summary>Sets the cells from an array, one value per column in column order.</summary>

@@ -722,9 +722,22 @@ Namespace DevExpress.XtraTreeList
             Invalidate()
         End Sub
 
-        Friend Sub OnNodeValueSet(node As TreeListNode)
+        ''' <summary>
+        ''' Redraws after a cell's value is set and, as the library does for a value set in code,
+        ''' raises CellValueChanged, except from that event's own handler or inside
+        ''' BeginUnboundLoad (BeginUpdate) or initialisation.
+        ''' </summary>
+        Friend Sub OnNodeValueSet(node As TreeListNode, column As TreeListColumn, value As Object)
             Invalidate()
+            If column Is Nothing OrElse _inCellValueChanged OrElse _updateCount > 0 OrElse _initCount > 0 Then Return
+            _inCellValueChanged = True
+            Try
+                RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(node, column, value))
+            Finally
+                _inCellValueChanged = False
+            End Try
         End Sub
+        Private _inCellValueChanged As Boolean
 
         Friend Sub OnStructureChanged()
             _shown = Nothing
@@ -1700,7 +1713,6 @@ Namespace DevExpress.XtraTreeList
             Dim ce As New CellValueChangedEventArgs(n, c, v)
             RaiseEvent CellValueChanging(Me, ce)
             n.SetValue(c, v)
-            RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(n, c, v))
         End Sub
 
         ''' <summary>Posts the editor's value and closes the editor.</summary>
