@@ -70,6 +70,7 @@ Namespace DevExpress.XtraTreeList
         Private _updateCount As Integer
         Private _initCount As Integer
         Private _sortCount As Integer
+        Private _inCellValueChanged As Boolean
         Private _focusedNode As TreeListNode
         Private _focusedColumn As TreeListColumn
         Private _autoFillColumn As TreeListColumn
@@ -737,7 +738,6 @@ Namespace DevExpress.XtraTreeList
                 _inCellValueChanged = False
             End Try
         End Sub
-        Private _inCellValueChanged As Boolean
 
         Friend Sub OnStructureChanged()
             _shown = Nothing
