@@ -15,6 +15,49 @@ Public Class NetworkRunTests
         NewModelClearingOutput()
     End Sub
 
+    ' Analysis > Transient, then Analysis > Transient Control: the run from 0 s to StopTime in steps of TimeStep.
+    Private Shared Sub SetTransientTimes(ByVal StopTime As String, ByVal TimeStep As String)
+        FORMMDI.tb_Analysis_Transient.PerformClick()
+        Assert.That(FORMMDI.AnalysisType, [Is].EqualTo(analysisTypeEnum.analysisTypeTransientXTS))
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_TransientControl.PerformClick(),
+            Function(F As Form)
+                If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                Dim UC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_TransientDurationUC_Fathom)().First()
+                UC.TXT_StartTime.Text = "0"
+                UC.TXT_StopTime.Text = StopTime
+                UC.TXT_TimeStepSize.Text = TimeStep
+                CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+    End Sub
+
+    ' Graph Results, XTS page: one object (by tag) of a type, one parameter against time, with no
+    ' message or unit window; the object is unticked again for the next graph.
+    Private Shared Function XTSCurve(ByVal ObjType As ComponentData.objtypesEnum, ByVal Tag As Integer, ByVal Parameter As String) As Dictionary(Of Double, Double)
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.SetActiveForm(FormGraphTabber)
+                                     With FORMGraphData
+                                         .tab_Specs.SelectedTabPage = .tab_XTS
+                                         .cmb_XTSTypes.SelectedIndex = .cmb_XTSTypes.RENVEVIAListGetIndex(ObjType)
+                                         .chklst_XTSObjects.SetItemChecked(.chklst_XTSObjects.RENVEVIAListGetIndex(Tag), True)
+                                         Dim Par = .cmb_XTSParameterY.Items.Cast(Of AFTListItem)().First(Function(It) It.Name = Parameter).Value
+                                         For Each Node As DevExpress.XtraTreeList.Nodes.TreeListNode In .tvw_XTSParameters.tvw_Params.Nodes
+                                             Node.SetValue(.tvw_XTSParameters.clParameter, Par)
+                                         Next
+                                         Assert.That(.GenerateNewGraph(True), [Is].True, String.Join(" | ", FORMGraph.ErrorMessages.Cast(Of Object)))
+                                         .chklst_XTSObjects.SetItemChecked(.chklst_XTSObjects.RENVEVIAListGetIndex(Tag), False)
+                                     End With
+                                 End Sub, Nothing)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Log.Shown.OfType(Of General_RadioButtons_Form), [Is].Empty, "a unit conversion window")
+        Dim Points As New Dictionary(Of Double, Double)
+        For Each P As DevExpress.XtraCharts.SeriesPoint In FORMGraph.GetGraphs()(0).GRA_Data.Series(0).Points
+            Points(P.NumericalArgument) = P.Values(0)
+        Next
+        Return Points
+    End Function
+
     ' Issue 34: J1 100 psia -> P1 (1000 ft) -> branch J2 -> P2 (500 ft) -> J3 90 psia and P3 (800 ft)
     ' -> J4 85 psia, air at 70 deg. F. By hand (isothermal Darcy-Weisbach with Colebrook, stagnation
     ' pressures at the junctions): 90.26 psia at J2, 2.552 = 0.548 + 2.004 lbm/s.
@@ -54,24 +97,11 @@ Public Class NetworkRunTests
             AddPipe(Api, 1, 1, 2, "1000")
             AddPipe(Api, 2, 2, 3, "500")
             Assert.That(Api.AFTAPISetJunctionCommonValue(2, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
-            ' Analysis > Transient, then Analysis > Transient Control.
-            FORMMDI.tb_Analysis_Transient.PerformClick()
-            Assert.That(FORMMDI.AnalysisType, [Is].EqualTo(analysisTypeEnum.analysisTypeTransientXTS))
-            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_TransientControl.PerformClick(),
-                Function(F As Form)
-                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
-                    Dim UC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_TransientDurationUC_Fathom)().First()
-                    UC.TXT_StartTime.Text = "0"
-                    UC.TXT_StopTime.Text = "4"
-                    UC.TXT_TimeStepSize.Text = "1"
-                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
-                    Return True
-                End Function)
-            Assert.That(Log.Failure, [Is].Null)
+            SetTransientTimes("4", "1")
             ' The valve's window: its transient in % of the steady Cv against absolute time.
             FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(2)
             Dim Cancel As Boolean
-            Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+            Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
                 Function(F)
                     Dim VForm = TryCast(F, Valve_Form)
                     If VForm Is Nothing Then Return False
@@ -96,26 +126,9 @@ Public Class NetworkRunTests
             RunToCompletion("TransientValve")
             Assert.That(IO.File.Exists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath))
             ' Graph Results: the XTS page, general junctions, J2, its stagnation pressure against time.
-            Log = RunWithDialogs(Sub()
-                                     FORMMDI.SetActiveForm(FormGraphTabber)
-                                     With FORMGraphData
-                                         .tab_Specs.SelectedTabPage = .tab_XTS
-                                         .cmb_XTSTypes.SelectedIndex = .cmb_XTSTypes.RENVEVIAListGetIndex(ComponentData.objtypesEnum.objtypeJctTransient)
-                                         .chklst_XTSObjects.SetItemChecked(.chklst_XTSObjects.RENVEVIAListGetIndex(2), True)
-                                         Dim Pressure = .cmb_XTSParameterY.Items.Cast(Of AFTListItem)().First(Function(It) It.Name.StartsWith("Pressure Stagnation")).Value
-                                         For Each Node As DevExpress.XtraTreeList.Nodes.TreeListNode In .tvw_XTSParameters.tvw_Params.Nodes
-                                             Node.SetValue(.tvw_XTSParameters.clParameter, Pressure)
-                                         Next
-                                         Assert.That(.GenerateNewGraph(True), [Is].True, String.Join(" | ", FORMGraph.ErrorMessages.Cast(Of Object)))
-                                     End With
-                                 End Sub, Nothing)
-            Assert.That(Log.Messages, [Is].Empty)
-            Dim Points As New List(Of DevExpress.XtraCharts.SeriesPoint)
-            For Each Series As DevExpress.XtraCharts.Series In FORMGraph.GetGraphs()(0).GRA_Data.Series
-                Points.AddRange(Series.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint))
-            Next
-            Dim Before = Points.Where(Function(P) P.NumericalArgument <= 2).Max(Function(P) P.Values(0))
-            Dim After = Points.Where(Function(P) P.NumericalArgument >= 4).Min(Function(P) P.Values(0))
+            Dim Pressure = XTSCurve(ComponentData.objtypesEnum.objtypeJctTransient, 2, "Pressure Stagnation Inlet")
+            Dim Before = Pressure.Where(Function(P) P.Key <= 2).Max(Function(P) P.Value)
+            Dim After = Pressure.Where(Function(P) P.Key >= 4).Min(Function(P) P.Value)
             Assert.That(After, [Is].GreaterThan(Before + 5), "psia at J2 before and after the closure")
         Finally
             XTSEnabled = OldXTS
@@ -137,21 +150,10 @@ Public Class NetworkRunTests
             Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.FLOW_KNOWN, 1, 100, 200), [Is].Empty)
             AddAssignedPressure(Api, 2, 500, 200, "90")
             AddPipe(Api, 1, 1, 2, "1000")
-            FORMMDI.tb_Analysis_Transient.PerformClick()
-            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_TransientControl.PerformClick(),
-                Function(F As Form)
-                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
-                    Dim UC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_TransientDurationUC_Fathom)().First()
-                    UC.TXT_StartTime.Text = "0"
-                    UC.TXT_StopTime.Text = "5"
-                    UC.TXT_TimeStepSize.Text = "0.5"
-                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
-                    Return True
-                End Function)
-            Assert.That(Log.Failure, [Is].Null)
+            SetTransientTimes("5", "0.5")
             FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(1)
             Dim Cancel As Boolean
-            Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+            Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
                 Function(F)
                     Dim J = TryCast(F, AssignedFlow_Form)
                     If J Is Nothing Then Return False
@@ -182,38 +184,14 @@ Public Class NetworkRunTests
             Assert.That(Log.Failure, [Is].Null)
             Assert.That(Log.Messages, [Is].Empty)
             RunToCompletion("TransientAssignedFlow")
-            ' Graph Results, XTS page: one object of a type, one parameter against time.
-            Dim Curve = Function(ObjType As ComponentData.objtypesEnum, Parameter As String) As Dictionary(Of Double, Double)
-                            Dim Points As New Dictionary(Of Double, Double)
-                            Log = RunWithDialogs(Sub()
-                                                     FORMMDI.SetActiveForm(FormGraphTabber)
-                                                     With FORMGraphData
-                                                         .tab_Specs.SelectedTabPage = .tab_XTS
-                                                         .cmb_XTSTypes.SelectedIndex = .cmb_XTSTypes.RENVEVIAListGetIndex(ObjType)
-                                                         .chklst_XTSObjects.SetItemChecked(.chklst_XTSObjects.RENVEVIAListGetIndex(1), True)
-                                                         Dim Par = .cmb_XTSParameterY.Items.Cast(Of AFTListItem)().First(Function(It) It.Name = Parameter).Value
-                                                         For Each Node As DevExpress.XtraTreeList.Nodes.TreeListNode In .tvw_XTSParameters.tvw_Params.Nodes
-                                                             Node.SetValue(.tvw_XTSParameters.clParameter, Par)
-                                                         Next
-                                                         Assert.That(.GenerateNewGraph(True), [Is].True, String.Join(" | ", FORMGraph.ErrorMessages.Cast(Of Object)))
-                                                         .chklst_XTSObjects.SetItemChecked(.chklst_XTSObjects.RENVEVIAListGetIndex(1), False) ' as found, for the next graph
-                                                     End With
-                                                 End Sub, Nothing)
-                            Assert.That(Log.Messages, [Is].Empty)
-                            Assert.That(Log.Shown.OfType(Of General_RadioButtons_Form), [Is].Empty, "a unit conversion window")
-                            For Each P As DevExpress.XtraCharts.SeriesPoint In FORMGraph.GetGraphs()(0).GRA_Data.Series(0).Points
-                                Points(P.NumericalArgument) = P.Values(0)
-                            Next
-                            Return Points
-                        End Function
-            Dim Flow = Curve(ComponentData.objtypesEnum.objtypePipeTransient, "Mass Flow Rate")
+            Dim Flow = XTSCurve(ComponentData.objtypesEnum.objtypePipeTransient, 1, "Mass Flow Rate")
             Assert.That({Flow(0), Flow(0.5), Flow(1)}, [Is].All.EqualTo(2).Within(0.1).Percent, "lbm/s in P1 to 1 s")
             Assert.That(Flow(5), [Is].EqualTo(3).Within(1).Percent, "lbm/s in P1 at 5 s")
-            Dim Pressure = Curve(ComponentData.objtypesEnum.objtypeJctTransient, "Pressure Stagnation Inlet")
+            Dim Pressure = XTSCurve(ComponentData.objtypesEnum.objtypeJctTransient, 1, "Pressure Stagnation Inlet")
             Assert.That(Pressure(0), [Is].EqualTo(96.2).Within(1).Percent, "psia at J1 at 0 s")
             Assert.That(Pressure(5), [Is].EqualTo(103.2).Within(1).Percent, "psia at J1 at 5 s")
-            ' J1's own net flow, graphed in the parameter's preferred units (the row was given none).
-            Dim Net = Curve(ComponentData.objtypesEnum.objtypeJctTransient, "Mass Flow Rate Net At Junction")
+            ' J1's own net flow, graphed in lbm/sec (the units the parameter's row is given).
+            Dim Net = XTSCurve(ComponentData.objtypesEnum.objtypeJctTransient, 1, "Mass Flow Rate Net At Junction")
             Assert.That(FORMGraphData.tvw_XTSParameters.GetGraphs(True)(0).Y1Units, [Is].EqualTo("lbm/sec"))
             Assert.That({Math.Abs(Net(0)), Net(5) / Net(0)}, [Is].EqualTo({2, 1.5}).Within(1).Percent, "J1's net lbm/s at 0 s and its rise to 5 s")
         Finally
