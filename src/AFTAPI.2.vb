@@ -74,6 +74,9 @@ Partial Module AFTAPI
                 If Single.TryParse(NewName, result) Then Return "Error: The base scenario's name cannot be only numbers"
 
                 ReturnCode = .RenameScenario(appdataIndex, NewName, False, False)
+                If ReturnCode <> 0 Then
+                    Return "Error: The scenario could not be renamed"
+                End If
 
                 ScenMgrForm.CurrentScenarioPath = .Scenario(appdataIndex).FullPath
                 If ScenMgrForm.WorkspaceScenarioPath = OrigFullPath Then
@@ -157,9 +160,9 @@ Partial Module AFTAPI
             ScenMgrForm.WorkspaceScenarioPath = ComponentData.ScenarioMgr.Scenario(CloneToIndex).FullPath
             ScenMgrForm.LoadScenarioTreeView()
             ScenMgrForm.LoadSelectedScenario(ScenMgrForm.TVW_Scenarios, UpdateCurrentScenario:=False)
-            ' Annotations are copied from the new parent's path, not from the scenario that was
-            ' cloned.
-            ComponentData.AnnotationMgr.SetShownAnnotSameAsScenario(CloneToParentFullPath, ScenMgrForm.CurrentScenarioPath)
+            ' Annotations are copied from the scenario that was cloned, not from the new parent's
+            ' path.
+            ComponentData.AnnotationMgr.SetShownAnnotSameAsScenario(CloneFromFullPath, ScenMgrForm.CurrentScenarioPath)
             Cursor.Current = Cursors.Default
             ' An existing erase-required flag is never downgraded. A clone on its own marks the
             ' model unsaved but keeps the output.
