@@ -109,7 +109,7 @@ Partial Module AFTAPI
                         Case OutputParamGroupEnum.paramGroupPipe
                             GetPipeInputVars(values, ParamInfo.OutputParamEquivalentID, ObjIndex, 0, -1)
                         Case OutputParamGroupEnum.paramGroupPipeHT
-                            GetPipeHTInputVars(values, ParamInfo.ChangeParamEquivalentID, ObjIndex)
+                            GetPipeHTInputVars(values, ParamInfo.OutputParamEquivalentID, ObjIndex)
                         Case OutputParamGroupEnum.paramGroupSlurry
                         Case OutputParamGroupEnum.paramGroupJct
                             GetJctInputVars(values, ParamInfo.OutputParamEquivalentID, ObjIndex, -1, 0)
