@@ -98,7 +98,7 @@ Partial Friend Module AFTAPI
         ''' </summary>
         Private Function GetAnalysisValueAndBuildReturnString(paramInfo As APIParamInfoExt, userUnits As String) As String
 
-            Dim doubleValue As Single
+            Dim doubleValue As Double
             Dim CurrentValueString As String
             Dim currentUnit As String
             Dim errorString As String
@@ -140,14 +140,14 @@ Partial Friend Module AFTAPI
             valueStringIsDoubleOrFloat = (paramInfo.BackingType Is GetType(Single) OrElse paramInfo.BackingType Is GetType(Double)) OrElse paramInfo.BackingType Is GetType(Integer)
 
             ' Only numeric backing types are parsed. Integer counts as numeric here, so integer
-            ' values also go through Single.TryParse and the unit conversion.
+            ' values also go through Double.TryParse and the unit conversion.
             parseWarningString = ""
             ' Boolean and text values such as "True" or an alias name are never parsed, so they
             ' raise no parse warning.
             If valueStringIsDoubleOrFloat Then
 
                 ' Only parse for float or double datatypes
-                If Not Single.TryParse(CurrentValueString, doubleValue) Then
+                If Not Double.TryParse(CurrentValueString, doubleValue) Then
                     ' On failure TryParse sets doubleValue to 0. The parse warning goes out as its
                     ' own error element, and the unit handling below still runs.
                     parseWarningString = "Problem parsing the backing value."
@@ -337,7 +337,7 @@ Partial Friend Module AFTAPI
             Select Case paramInfo.ParamId
                 Case APIParamFluidProperties.UserSpecifiedDensity
                     ' The value is written as text, and the caller parses it back with
-                    ' Single.TryParse.
+                    ' Double.TryParse.
                     valueString = SystemData.Density.ToString
                     unitsString = SystemData.DensityUnits ' Density units
                 Case APIParamFluidProperties.FirstFluidAliasName
