@@ -45,6 +45,8 @@ Partial Module AFTAPI
                 Dim MyHttpWebRequest As Net.HttpWebRequest = CType(Net.WebRequest.Create(URI), Net.HttpWebRequest)
                 MyHttpWebRequest.Timeout = 100
                 Dim MyHttpWebResponse As Net.HttpWebResponse = CType(MyHttpWebRequest.GetResponse, Net.HttpWebResponse)
+                MyHttpWebResponse.Close()
+                Return True
             Catch ex As System.Exception
                 'if this is the last time we try to ping, return false
                 If i = NumberOfPings Then
@@ -213,6 +215,10 @@ Partial Module AFTAPI
                 End If
                 Return ActionErrorEnum.NoErrors 'Return the confirmation of success.
             Catch ex As System.Exception
+                APIRun = False
+                If SilentRun Then
+                    SilentAPIRun = False
+                End If
                 'Return the confirmation of failure.
                 Return ActionErrorEnum.Errors
             End Try
@@ -356,6 +362,7 @@ Partial Module AFTAPI
 
                 End If
             Catch ex As System.Exception
+                APICall = False
                 Return ex.Message
             End Try
             APICall = False
@@ -564,8 +571,6 @@ Partial Module AFTAPI
         Public Function AFTAPISetPipeMaterialInfo(PipeTag As Integer, NewMaterial As String, NewSize As String, NewType As String) As String Implements IAFTAPI.AFTAPISetPipeMaterialInfo
 
             AFTAPISetPipeValue(PipeTag, AFTAPIParameters.APIParamPipeInput.Material, NewMaterial)
-            AFTAPISetPipeValue(PipeTag, AFTAPIParameters.APIParamPipeInput.NominalSizeSet, NewSize)
-            AFTAPISetPipeValue(PipeTag, AFTAPIParameters.APIParamPipeInput.NominalTypeSet, NewType)
 
             'Now set the ID
             'Note: the AFTAPISetPipe value changes the Nominal Size And Nominal Type settings to 0 whenever a non size/type variable is set
@@ -576,6 +581,8 @@ Partial Module AFTAPI
             Dim tNomTypeIndex As Integer = PipeMaterialList(tMatIndex).PipeSize(tNomSizeIndex).GetTypeIndex(NewType)
             Dim tPipeID As Single = PipeMaterialList(tMatIndex).PipeSize(tNomSizeIndex).PipeType(tNomTypeIndex).ID
             AFTAPISetPipeValue(PipeTag, AFTAPIParameters.APIParamPipeInput.ID, tPipeID)
+            AFTAPISetPipeValue(PipeTag, AFTAPIParameters.APIParamPipeInput.NominalSizeSet, NewSize)
+            AFTAPISetPipeValue(PipeTag, AFTAPIParameters.APIParamPipeInput.NominalTypeSet, NewType)
 
         End Function
         Public Function AFTAPISetFluid(Fluid As RENVEVIAStandardFluids, Temperature As Double) As String Implements IAFTAPI.AFTAPISetFluid
