@@ -478,7 +478,7 @@ Partial Public Module AFTAPIParameters
             Case APIParamJunctionReliefValveInput.SetPressure : Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionReliefValveInput.BackPressure : Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionReliefValveInput.Xt : Return UNIT_NONE
-            Case APIParamJunctionReliefValveInput.CdA : Return UNIT_NONE
+            Case APIParamJunctionReliefValveInput.CdA : Return UNIT_AREA
             Case APIParamJunctionReliefValveInput.BlowdownPressure : Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionReliefValveInput.OverPressure : Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionReliefValveInput.RemoteHighPressure : Return UNIT_PRESSURE_GAUGE
@@ -582,7 +582,7 @@ Partial Public Module AFTAPIParameters
     Friend Function APIParamJunctionScreenInputEquivalentInternalId(ByVal Parameter As APIParamJunctionScreenInput) As ComponentData.ChangeParamsEnum
         Select Case Parameter
             Case APIParamJunctionScreenInput.LossValue : Return ComponentData.ChangeParamsEnum.prmJctScreenLossValue
-            Case APIParamJunctionScreenInput.CdA : Return ComponentData.ChangeParamsEnum.prmJctReliefVlvCdA
+            Case APIParamJunctionScreenInput.CdA : Return ComponentData.ChangeParamsEnum.prmJctScreenCdA
 
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
