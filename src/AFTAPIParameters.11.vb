@@ -430,10 +430,9 @@ Partial Public Module AFTAPIParameters
             Case APIParamJunctionValveInput.RestrictArea,
                  APIParamJunctionValveInput.CdA
                 Return 1
-            ' -2 is distinct from the -1 placeholder. A test for -1 alone will not treat BackPres
-            ' as having no unit family.
+            ' BackPres uses family 6, the same as the other pressure inputs.
             Case APIParamJunctionValveInput.BackPres
-                Return -2
+                Return 6
             Case APIParamJunctionValveInput.BackTemp
                 Return 7
             Case Else
