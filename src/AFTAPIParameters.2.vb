@@ -86,7 +86,7 @@ Partial Public Module AFTAPIParameters
                 Case APIParamObj.JunctionCommonInput
                     For Each param As APIParamJunctionCommonInput In [Enum].GetValues(GetType(APIParamJunctionCommonInput))
                         ext = New APIParamInfoExt(info, param, APIParamJunctionCommonInputEquivalentInternalId(param), APIParamJunctionCommonInputType(param))
-                        ext.Name = GetChangeParamText(objtypesEnum.objtypePipe, ext.EquivalentInternalId)
+                        ext.Name = GetChangeParamText(objtypesEnum.objtypeJct, ext.EquivalentInternalId)
                         ext.NameOfEnum = param.ToString
                         ext.UnitFamily = APIParamJunctionCommonInputUnitFamily(param)
                         ext.IsValidInAppContext = APIParamJunctionCommonInputIsValidInAppContext(param)
