@@ -336,9 +336,11 @@ Partial Module AFTAPI
                         ' is changed and an error is returned.
                         If ComponentData.SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.User Then
                             ComponentData.SystemData.Density = density
-                            ' The units are stored as given, including an empty string. The check
-                            ' in the caller does not block them.
-                            ComponentData.SystemData.DensityUnits = unitsString
+                            ' The units are stored only when given and in the parameter's family.
+                            ' Otherwise the current units are kept.
+                            If Not String.IsNullOrEmpty(unitsString) AndAlso IsUnitsInFamily(paramInfo.UnitFamily, unitsString) Then
+                                ComponentData.SystemData.DensityUnits = unitsString
+                            End If
                         Else
                             errorString = "The fluid must be set to User Specified."
                         End If
@@ -380,8 +382,7 @@ Partial Module AFTAPI
                         If count < 1 Then
                             count = 1
                             errorString = "Fixed section count corrected to minimum of 1."
-                        End If
-                        If count <> fixVar Then
+                        ElseIf count <> fixVar Then
                             errorString = "Fixed section count was not an integer - it was rounded to " & count.ToString & "."
                         End If
                     Else
