@@ -189,6 +189,7 @@ Public Class AFTContentAlign
         ' Rebuilding discards the old buttons, so changing the style or ShowText loses the
         ' current selection.
         Me.Controls.Clear()
+        mTools.Dispose()
         Dim tools As New ToolStrip
         tools.GripStyle = ToolStripGripStyle.Hidden
         tools.AutoSize = False
@@ -211,7 +212,7 @@ Public Class AFTContentAlign
                 ' The blank middle button with tag 0 keeps the 3x3 flow, so the bottom row
                 ' still wraps to its own line.
                 AddToolstripButtons(New String() {"MiddleLeft", "", "MiddleRight"}, New String() {ContentAlignment.MiddleLeft, 0, ContentAlignment.MiddleRight})
-                AddToolstripButtons(New String() {"BottomLeft", "BottomCenter", "BottomRight"}, New String() {ContentAlignment.BottomLeft, ContentAlignment.MiddleCenter, ContentAlignment.BottomRight})
+                AddToolstripButtons(New String() {"BottomLeft", "BottomCenter", "BottomRight"}, New String() {ContentAlignment.BottomLeft, ContentAlignment.BottomCenter, ContentAlignment.BottomRight})
             Case AFTAlignSelectEnum.ContentAlignment
                 mRows = 3
                 mCols = 3
