@@ -216,7 +216,7 @@ Class AFTDiagramAnnotationLine
             ' Applies the snap point Paint last chose to the free end, then clears it so it is not
             ' applied again. With no repaint during the drag, nothing snaps.
             If Not selectedPoint.IsEmpty Then
-                Me.SetPoint(0, selectedPoint)
+                If My.Computer.Keyboard.ShiftKeyDown Then Me.SetPoint(0, selectedPoint)
                 selectedPoint = PointF.Empty
             End If
         End If
@@ -271,9 +271,10 @@ Class AFTDiagramAnnotationLine
         Next
 
         ' draw a dash line between the two points
-        Dim dashedPen As New Pen(Brushes.Red, 2)
-        dashedPen.DashStyle = Drawing2D.DashStyle.Dash
-        g.DrawLine(dashedPen, startLink, selectedPoint)
+        Using dashedPen As New Pen(Brushes.Red, 2)
+            dashedPen.DashStyle = Drawing2D.DashStyle.Dash
+            g.DrawLine(dashedPen, startLink, selectedPoint)
+        End Using
 
     End Sub
 
