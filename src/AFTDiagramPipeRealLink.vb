@@ -36,6 +36,7 @@ Friend Class AFTDiagramPipeRealLink
                 rectpen.DashStyle = Drawing2D.DashStyle.Dash
                 rectpen.DashPattern = {5, 5}
                 g.DrawRectangle(rectpen, AFTCornerRectangle.X, AFTCornerRectangle.Y, AFTCornerRectangle.Width, AFTCornerRectangle.Height)
+                rectpen.Dispose()
             End If
         End If
         ' Guides appear only for the isometric style with snapping after the drag and without
@@ -223,6 +224,7 @@ Friend Class AFTDiagramPipeRealLink
                 End If
             End If
         Next
+        isoPen.Dispose()
     End Sub
 
     Public Function PointCloseToISOPoint(ByVal p As PointF) As Boolean
