@@ -49,8 +49,8 @@ Friend Class AFTFile
     ''' left unchanged.
     ''' </summary>
     Public Sub New(filenum As Integer, path As String, ByRef errorMsg As String)
+        Dim SR As IO.StreamReader = Nothing
         Try
-            Dim SR As IO.StreamReader
             If GeneralPref.FilesInUnicode Then
                 Dim fileBytes = IO.File.ReadAllBytes(path)
                 Dim preamble = System.Text.Encoding.Unicode.GetPreamble()
@@ -96,6 +96,7 @@ Friend Class AFTFile
             Me.mCurrentLine = 0
             Me.mNumber = filenum
         Catch ex As Exception
+            If SR IsNot Nothing Then SR.Close()
             errorMsg = ex.Message
         End Try
     End Sub
