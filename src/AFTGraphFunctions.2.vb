@@ -32,7 +32,7 @@ Partial Module AFTGraphFunctions
             End With
         Next jtag
 
-        If NumPumps = 1 Then Return True
+        If NumPumps = 1 Then Exit Function
 
         ' The head data are compared at the average flow of each pump's PipeIndex(2) pipe.
         ' Math.Abs drops the sign of the index. For example, flows of 100, 120 and 140 give 120.
@@ -44,7 +44,7 @@ Partial Module AFTGraphFunctions
         Next
         FlowAverage /= CDbl(NumPumps)
 
-        CheckPumpCurvesIdentical = True
+        If Not CheckPumpCurvesIdentical Then Exit Function
 
         ' Every ordered pair is compared, so n pumps take n*(n-1) comparisons. Any mismatch makes
         ' the result False.
@@ -124,7 +124,7 @@ Partial Module AFTGraphFunctions
                     ' restarts from the current flow in the pipe on PipeIndex(2).
                     If NearRealNumbers(Slope, 0.0#) And NearRealNumbers(FlowGuess, 0.01) Then
                         'very flat head, most likely caused by neg init vel correction.  Set flow to something real and establish a non-flat curve
-                        Flow = PipeObj(JctObj(JctIndex).PipeIndex(2)).OutputFlowPipe
+                        Flow = PipeObj(Math.Abs(JctObj(JctIndex).PipeIndex(2))).OutputFlowPipe
                         dQ = Flow * 1.1
                         qDP = Flow * 0.9
                         dQDP = CompressorDP(JctIndex, dQ, True, -1.0!, Speed <> 0.0!, False, -1.0!)
@@ -139,7 +139,7 @@ Partial Module AFTGraphFunctions
                         Message = String.Concat(ErrorText)
                         Message &= " The " & PumpTypeText & " head curve has a region that is flat which cannot be solved with this graphing method."
                         Message &= " If you change the " & PumpTypeText & " data slghtly to make it sloped it may resolve this error."
-                        ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        If Not ErrFlag Then ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         ErrFlag = True
                     End If
                 End If
@@ -175,8 +175,9 @@ Partial Module AFTGraphFunctions
             WriteLog()
             FindPumpFlowForGivenDP = FlowGuess
             ErrFlag = True
+        Else
+            FindPumpFlowForGivenDP = CSng(Flow)
         End If
-        FindPumpFlowForGivenDP = CSng(Flow)
 
     End Function
 
@@ -510,7 +511,7 @@ Partial Module AFTGraphFunctions
             Case 4, 5 'density
                 Factor = Convert_From_lbm_ft3(Units)
             Case 6, 7 'enthalpy
-                Factor = Convert_To_Btu_p_lbm(Units)
+                Factor = Convert_From_Btu_p_lbm(Units)
             Case 10 'flow
                 If IsStdNormFlow(Units) Then
                     Factor = 1.0!
