@@ -404,8 +404,8 @@ Partial Module AFTGraphFunctions
                         End If
                         If ShowCorrected Then ReturnDict(ReturnDict.Count - 1).Add(PlotType.Corrected)
                         If ShowCorrection Then ReturnDict(ReturnDict.Count - 1).Add(PlotType.Correction)
-                        If ShowAOR Then ReturnDict(ReturnDict.Count - 1).Add(PlotType.AOR)
-                        If ShowPOR Then ReturnDict(ReturnDict.Count - 1).Add(PlotType.POR)
+                        If ShowAOR AndAlso JctObj(PumpIndex).JPump.Speed <> 1 Then ReturnDict(ReturnDict.Count - 1).Add(PlotType.AOR)
+                        If ShowPOR AndAlso JctObj(PumpIndex).JPump.Speed <> 1 Then ReturnDict(ReturnDict.Count - 1).Add(PlotType.POR)
                     End If
                 Else   'original curve showing behavior
                     If ShowMinCurve Then
