@@ -138,9 +138,9 @@ Partial Module AFTGraphFunctions
                 GetPumpConversionFactors(Instruction, PumpWorkingDataByIndex(tag), ConversionBasis)
             Next
 
-            LocalData = "Operating point for each pump:"
+            Instruction.CurveExplanation.Append(vbCr & "Operating point for each pump:")
             For Each pData In PumpWorkingDataByIndex.Keys
-                LocalData &= vbCr & vbTab & JctObj(PumpWorkingDataByIndex(pData).PumpIndex).NumberAndName(True, 1, True)
+                LocalData = vbTab & JctObj(PumpWorkingDataByIndex(pData).PumpIndex).NumberAndName(True, 1, True)
 
                 ' These outputs are read before any pump or valve is changed, so the operating
                 ' points describe the user's last solved run.
@@ -439,6 +439,7 @@ Partial Module AFTGraphFunctions
                         End Select
 
                         yData = UpstreamValue
+                        Series2DataArray(Series2DataArray.Count - 1) = yData
                     End If
                 End If
 
