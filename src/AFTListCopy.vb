@@ -74,7 +74,7 @@ Public  Function CanExtend(ByVal extendee As Object) As Boolean Implements IExte
 			Me.GetAddControl(ctrl).AFTListCopyEnabled = value
 		End Sub
 		Private Sub KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
-			If Not Me.Enabled Then Exit Sub
+			If Not Me.Enabled OrElse Not Me.GetAFTListCopyEnabled(CType(sender, Control)) Then Exit Sub
 			If (e.KeyCode = Keys.A Or e.KeyCode = Keys.C) And e.Control Then
 				If e.KeyCode = Keys.A Then
 					' SelectAll and copySelected act on CurrentControl, so it must be set first.
@@ -93,14 +93,14 @@ Public  Function CanExtend(ByVal extendee As Object) As Boolean Implements IExte
 		End Sub
 
 		Private Sub KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
-			If Not Me.Enabled Then Exit Sub
+			If Not Me.Enabled OrElse Not Me.GetAFTListCopyEnabled(CType(sender, Control)) Then Exit Sub
 			' Swallows every typed character, so keyboard typing never reaches the list while the
 			' component is enabled.
 			e.Handled = True
 		End Sub
 
 		Private Sub ControlClick(ByVal sender As Object, ByVal e As MouseEventArgs)
-			If Not Me.Enabled Then Exit Sub
+			If Not Me.Enabled OrElse Not Me.GetAFTListCopyEnabled(CType(sender, Control)) Then Exit Sub
 			If e.Button = System.Windows.Forms.MouseButtons.Right Then
 				Me.CurrentControl = CType(sender, Control)
 				' The menu opens at the cursor, converted to the list's own coordinates.
