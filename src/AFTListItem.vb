@@ -41,7 +41,7 @@
     Public Overrides Function Equals(ByVal obj As Object) As Boolean
         ' Only an object of exactly the same runtime type can be equal, so an instance of a
         ' derived class never equals a base instance.
-        If obj Is Nothing OrElse IsDBNull(obj) = True Or obj.GetType IsNot Me.GetType() Then
+        If obj Is Nothing OrElse IsDBNull(obj) = True OrElse obj.GetType IsNot Me.GetType() Then
             Return False
         Else
             ' Late-bound member access, which is valid because the type check above guarantees
