@@ -35,27 +35,39 @@ Friend Class AFTPageConfig
             Try
                 If String.IsNullOrEmpty(value) = False Then
                     If IO.File.Exists(value) Then
-                        Image = New Bitmap(value)
+                        SetImage(LoadBitmap(value))
                     Else
                         Try
                             Dim data() = value.Split("\"c)
                             If IO.File.Exists(ProjectDir & "\" & data(data.Length - 1)) Then
-                                Image = New Bitmap(ProjectDir & "\" & data(data.Length - 1))
+                                SetImage(LoadBitmap(ProjectDir & "\" & data(data.Length - 1)))
                             Else
-                                Image = Nothing
+                                SetImage(Nothing)
                             End If
                         Catch ex As Exception
-                            Image = Nothing
+                            SetImage(Nothing)
                         End Try
                     End If
                 End If
 
             Catch ex As Exception
-                Image = Nothing
+                SetImage(Nothing)
             End Try
         End Set
     End Property
     Private mImagePath As String
+    Private Sub SetImage(img As Image)
+        Dim old As Image = Image
+        Image = img
+        If old IsNot Nothing AndAlso old IsNot img Then old.Dispose()
+    End Sub
+    Private Shared Function LoadBitmap(path As String) As Bitmap
+        Using src As New Bitmap(path)
+            Dim copy As New Bitmap(src)
+            copy.SetResolution(src.HorizontalResolution, src.VerticalResolution)
+            Return copy
+        End Using
+    End Function
     Friend Property Image As Image
     Private curpage As Integer = 0
     Public Sub New(fnt As Font)
@@ -148,6 +160,7 @@ Friend Class AFTPageConfig
                 e.Graphics.DrawRectangle(pn, rect2)
                 e.Graphics.DrawRectangle(pn, rect3)
         End Select
+        pn.Dispose()
     End Sub
     Public Sub DrawBox(rect As Rectangle, pn As Pen, e As System.Drawing.Graphics, pageNum As Integer, maxPageNum As Integer, username As String)
         Dim graphleft As RectangleF
