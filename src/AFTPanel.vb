@@ -46,7 +46,7 @@ Public Class AFTPanel
     End Property
 
     <System.ComponentModel.Category("_AFT"), _
-    System.ComponentModel.DefaultValue(ContentAlignment.MiddleCenter)> Public Property TextAlign() As ContentAlignment
+    System.ComponentModel.DefaultValue(ContentAlignment.MiddleLeft)> Public Property TextAlign() As ContentAlignment
         Get
             Return mTextAlign
         End Get
@@ -68,6 +68,7 @@ Public Class AFTPanel
             Dim g As System.Drawing.Graphics = Me.CreateGraphics()
             Dim sf As SizeF
             sf = g.MeasureString(Me.Text, Me.Font)
+            g.Dispose()
 
             Select Case Value
                 ' Inherit is treated as Horizontal. TextAlign, TextDirection, GradientAngle, Width
@@ -313,10 +314,17 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
         'Add mouse event handlers
         MyBase.OnControlAdded(e)
         ' The panel gets MouseLeave when the pointer moves onto a child, so these handlers put the
-        ' hover state back on. Hover is cleared only by the panel's own MouseLeave.
+        ' hover state back on. Hover is cleared by the panel's own MouseLeave, or by a child's
+        ' MouseLeave when the pointer is no longer over the panel.
         AddHandler e.Control.MouseEnter, AddressOf ChildMouseEnter
         AddHandler e.Control.MouseHover, AddressOf ChildMouseHover
+        AddHandler e.Control.MouseLeave, AddressOf ChildMouseLeave
 
+    End Sub
+
+    Private Sub ChildMouseLeave(ByVal o As Object, ByVal e As System.EventArgs)
+        MouseOver = Me.ClientRectangle.Contains(Me.PointToClient(Control.MousePosition))
+        CheckInvalidate()
     End Sub
 
     Public Sub ChildMouseEnter(ByVal o As Object, ByVal e As System.EventArgs)
@@ -395,7 +403,6 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
 
         'Computes a new boundary to paint in
         Dim x, y, xpos, ypos As Single
-        Call MyBase.OnPaint(e)
 
         ' Set new size
         x = Me.Size.Width
@@ -503,6 +510,9 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
 
 
         End If
+        p.Dispose()
+        bghit.Dispose()
+        bfgit.Dispose()
 
     End Sub
     Public Sub PaintPanelBack(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal IsHovering As Boolean)
@@ -603,8 +613,11 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
 
             ' Draw the text
             If Me.Text.Length > 0 Then
-                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), rctText, sf)
+                Using br As New SolidBrush(Me.ForeColor)
+                    e.Graphics.DrawString(Me.Text, Me.Font, br, rctText, sf)
+                End Using
             End If
+            sf.Dispose()
 
         Catch exc As Exception
 
@@ -701,6 +714,8 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
                 e.Graphics.DrawLine(ppDark, 0, h + bd, w + rd, h + bd)
                 If Not mBorderColorDarkOnly Then e.Graphics.DrawLine(ppLight, l, h - 1 - bd, w + r - rd, h - 1 - bd)
             End If
+            ppLight.Dispose()
+            ppDark.Dispose()
 
         Catch exc As Exception
 
