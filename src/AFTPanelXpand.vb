@@ -28,6 +28,7 @@ Public Class AFTPanelXpand
     Private mCollapsedImage As System.Drawing.Image
     Private mExpandedHeight As Integer
     Private mFillHeaderWithButton As Boolean
+    Private mShownExpanded As Boolean
 #End Region
 
 #Region " Subs and Functions "
@@ -359,12 +360,14 @@ Public Class AFTPanelXpand
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
-        If BorderTop Then e.Graphics.DrawLine(New System.Drawing.Pen(BorderColor), 0, 0, Me.Width, 0)
-        If BorderLeft Then e.Graphics.DrawLine(New System.Drawing.Pen(BorderColor), 0, 0, 0, Me.Height)
-        If BorderRight Then e.Graphics.DrawLine(New System.Drawing.Pen(BorderColor), Me.Width - 1, 0, Me.Width - 1, Me.Height)
-        If mIsExpanded Then
-            If BorderBottom Then e.Graphics.DrawLine(New System.Drawing.Pen(BorderColor), 0, Me.Height - 1, Me.Width, Me.Height - 1)
-        End If
+        Using borderPen As New System.Drawing.Pen(BorderColor)
+            If BorderTop Then e.Graphics.DrawLine(borderPen, 0, 0, Me.Width, 0)
+            If BorderLeft Then e.Graphics.DrawLine(borderPen, 0, 0, 0, Me.Height)
+            If BorderRight Then e.Graphics.DrawLine(borderPen, Me.Width - 1, 0, Me.Width - 1, Me.Height)
+            If mIsExpanded Then
+                If BorderBottom Then e.Graphics.DrawLine(borderPen, 0, Me.Height - 1, Me.Width, Me.Height - 1)
+            End If
+        End Using
     End Sub
     Private Sub CommandClick(ByVal sender As Object, ByVal e As System.EventArgs)
         IsExpanded = Not (IsExpanded)
@@ -377,6 +380,7 @@ Public Class AFTPanelXpand
     ''' collapse. SetHeader reruns so the line and button widths follow the panel.
     ''' </summary>
     Protected Overrides Sub OnSizeChanged(ByVal e As System.EventArgs)
+        MyBase.OnSizeChanged(e)
         If mIsExpanded Then
             mExpandedHeight = Me.Height
             Me.Invalidate()
@@ -398,7 +402,7 @@ Public Class AFTPanelXpand
         If Not (IsExpanded) Then
 
             ' Saved before shrinking so expanding restores it.
-            mExpandedHeight = Me.Height
+            If mShownExpanded Then mExpandedHeight = Me.Height
 
             ' A minimum height above HeaderHeight would otherwise block the shrink.
             Me.MinimumSize = New Drawing.Size(Me.MinimumSize.Width, 0)
@@ -420,6 +424,7 @@ Public Class AFTPanelXpand
             End If
             RaiseEvent PanelExpanded(Me)
         End If
+        mShownExpanded = mIsExpanded
         ' Runs last because the no-header layout depends on the new expansion state.
         SetHeader(mHasHeader)
         Me.Invalidate()
