@@ -10,6 +10,8 @@ Public Class AFTTooltipFlyout
     Private ShowDelay, HideDelay As Stopwatch
     Private AddDelayToClose As Boolean
     Private WithEvents InternalTipUC As AFTTipUC
+    Private HookedOwner As Control
+    Private IncludedControls As List(Of Control)
 
     Public Shared Function CreateFlyoutTip(OwnerControl As Control, ParentControl As Control, Data As AFTTipData, Optional IncludeControls As List(Of Control) = Nothing, Optional BeakLocation As BeakPanelBeakLocation = BeakPanelBeakLocation.Top, Optional Opacity As Double = 1, Optional Width As Integer = 250) As AFTTooltipFlyout
         Return New AFTTooltipFlyout(OwnerControl, ParentControl, Data, IncludeControls, BeakLocation, Opacity, Width)
@@ -24,20 +26,23 @@ Public Class AFTTooltipFlyout
         Me.AddDelayToClose = False
 
 
-        AddHandler Me.OwnerControl.MouseEnter, Sub() Show1()
+        Me.HookedOwner = Me.OwnerControl
+        AddHandler Me.OwnerControl.MouseEnter, AddressOf OwnerEnter
         AddHandler Me.MouseEnter, Sub() Show1()
-        AddHandler Me.OwnerControl.MouseLeave, Sub() Hide1()
+        AddHandler Me.OwnerControl.MouseLeave, AddressOf OwnerLeave
         AddHandler Me.MouseLeave, Sub() Hide1()
         StartTimers()
         SetVisualStyle(Opacity, BeakLocation)
         ExpanderChange(True)
         Me.Parent.Controls.Add(Me)
         If Not IncludeControls Is Nothing Then
+            Me.IncludedControls = New List(Of Control)(IncludeControls)
             For Each con As Control In IncludeControls
-                AddHandler con.MouseEnter, Sub() Show1()
-                AddHandler con.MouseLeave, Sub() Hide1()
+                AddHandler con.MouseEnter, AddressOf OwnerEnter
+                AddHandler con.MouseLeave, AddressOf OwnerLeave
             Next
         End If
+        AddHandler Me.Disposed, AddressOf TipDisposed
 
         ' Child labels raise their own enter and leave events. Hooking them means moving from the
         ' panel onto a label fires Hide1 and then Show1, so the tip stays up.
@@ -79,6 +84,31 @@ Public Class AFTTooltipFlyout
 
     Private Sub TipShown()
         ExpanderChange(True)
+    End Sub
+
+    Private Sub OwnerEnter(sender As Object, e As EventArgs)
+        Show1()
+    End Sub
+
+    Private Sub OwnerLeave(sender As Object, e As EventArgs)
+        Hide1()
+    End Sub
+
+    Private Sub TipDisposed(sender As Object, e As EventArgs)
+        If CursorTimer IsNot Nothing Then
+            CursorTimer.Stop()
+            CursorTimer.Dispose()
+        End If
+        If HookedOwner IsNot Nothing Then
+            RemoveHandler HookedOwner.MouseEnter, AddressOf OwnerEnter
+            RemoveHandler HookedOwner.MouseLeave, AddressOf OwnerLeave
+        End If
+        If IncludedControls IsNot Nothing Then
+            For Each con As Control In IncludedControls
+                RemoveHandler con.MouseEnter, AddressOf OwnerEnter
+                RemoveHandler con.MouseLeave, AddressOf OwnerLeave
+            Next
+        End If
     End Sub
 
     Private Sub StartTimers()
