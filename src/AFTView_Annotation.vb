@@ -21,7 +21,7 @@ Friend Class AFTView_Annotation
 		Set(value As System.Drawing.Drawing2D.DashStyle)
 			' A fresh pen is built from the current line colour, because only the dash style
 			' changes.
-			Dim p As New Pen(Line.PenColor)
+			Dim p As New Pen(Line.PenColor, Line.PenWidth)
 			p.DashStyle = value
 			Line.Pen = p
 		End Set
@@ -395,11 +395,13 @@ Friend Class AFTView_Annotation
 		mLine.parentAnnotation = Me
 
 		Dim p As GraphicsPath = Drawing.MakePath
+		Using backBrush As New SolidBrush(mBackgroundColor)
 		If BorderShape = Annotation.AnnotationShapeEnum.Rectangle Then
-			g.FillRectangle(New SolidBrush(mBackgroundColor), Bounds)
+			g.FillRectangle(backBrush, Bounds)
 		ElseIf BorderShape <> Annotation.AnnotationShapeEnum.Line Then
-			g.FillPath(New SolidBrush(BackgroundColor), p)
+			g.FillPath(backBrush, p)
 		End If
+		End Using
 
 		If Img Is Nothing = False Then
 			br = New TextureBrush(Img)
@@ -431,7 +433,7 @@ Friend Class AFTView_Annotation
 		' rounds to 6, giving 3.
 		If Padding.All <> CLng(mBorderWidth) \ 2 Then mpadding = New Padding(CLng(mBorderWidth) \ 2)
 
-		Dim borderPen = New Pen(New SolidBrush(mBorderColor), mBorderWidth)
+		Using borderPen As New Pen(mBorderColor, mBorderWidth)
 		borderPen.DashStyle = mBorderStyle
 
 		Select Case mBorderShape
@@ -460,6 +462,7 @@ Friend Class AFTView_Annotation
 				Me.Width = 1
 				Me.Height = 1
 		End Select
+		End Using
 
 		Try
 			If AFTAnnotation Is Nothing Then Exit Sub
@@ -468,7 +471,7 @@ Friend Class AFTView_Annotation
 			' shows them.
 			If mShowText = False Then Exit Sub
 			'text
-			Dim sf As New StringFormat
+			Using sf As New StringFormat, textBrush As New SolidBrush(TextColor)
 
 			Select Case AFTAnnotation.TextAlignment
 				Case System.Drawing.ContentAlignment.BottomLeft, System.Drawing.ContentAlignment.BottomCenter, System.Drawing.ContentAlignment.BottomRight
@@ -489,10 +492,11 @@ Friend Class AFTView_Annotation
 			End Select
 
 			If view.IsPrinting Then
-				g.DrawString(Text, mfont, New SolidBrush(TextColor), New Rectangle(rect_fill.Left + mpadding.Left / 2, rect_fill.Top + mpadding.Top / 2, rect_fill.Width - (mpadding.Right - mpadding.Left) / 2, rect_fill.Height - (mpadding.Top - mpadding.Bottom) / 2), sf)
+				g.DrawString(Text, mfont, textBrush, New Rectangle(rect_fill.Left + mpadding.Left / 2, rect_fill.Top + mpadding.Top / 2, rect_fill.Width - (mpadding.Right - mpadding.Left) / 2, rect_fill.Height - (mpadding.Top - mpadding.Bottom) / 2), sf)
 			Else
-				g.DrawString(Text, mfont, New SolidBrush(TextColor), New Rectangle(rect_fill.Left + mpadding.Left, rect_fill.Top + mpadding.Top, rect_fill.Width - mpadding.Right - mpadding.Left, rect_fill.Height - mpadding.Top - mpadding.Bottom), sf)
+				g.DrawString(Text, mfont, textBrush, New Rectangle(rect_fill.Left + mpadding.Left, rect_fill.Top + mpadding.Top, rect_fill.Width - mpadding.Right - mpadding.Left, rect_fill.Height - mpadding.Top - mpadding.Bottom), sf)
 			End If
+			End Using
 
 			' Markers are drawn only for nodes that cannot be moved. The eye marks a hidden node.
 			' The lock appears only in the two named views, only for a selected node, and only
