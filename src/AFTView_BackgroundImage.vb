@@ -21,6 +21,10 @@ Class AFTView_BackgroundImage
             mImagePath = Value
             ' Cleared on every assignment, so it only describes the latest load attempt.
             encounteredMemoryIssue = False
+            If Img IsNot Nothing Then
+                Img.Dispose()
+                Img = Nothing
+            End If
             If mImagePath.Trim <> "" Then
                 Try
                     Img = New System.Drawing.Bitmap(Value)
