@@ -242,9 +242,12 @@ Partial Module Graphics
                 If (FORMWorkspace.DiagramWS.Selection.Contains(Me) = False) Then
                     SelectJustMe()
                 End If
-                GenerateGraph()
-                Cursor.Current = Cursors.Default
-                EnableDisableInterface(True)
+                Try
+                    GenerateGraph()
+                Finally
+                    Cursor.Current = Cursors.Default
+                    EnableDisableInterface(True)
+                End Try
             End If
         End Sub
 
