@@ -274,8 +274,9 @@ Imports Northwoods.Go
                     ' The selection border sits 1 unit outside the image. PipeIsSelected set
                     ' here also forces the lock mark below.
                     If AFTPaintSelected Then
-                        Dim MyPen As New Pen(New SolidBrush(view.PrimarySelectionColor), 2)
-                        g.DrawRectangle(MyPen, mAFTImage.Left - 1, mAFTImage.Top - 1, mAFTImage.Width + 2, mAFTImage.Height + 2)
+                        Using MyBrush As New SolidBrush(view.PrimarySelectionColor), MyPen As New Pen(MyBrush, 2)
+                            g.DrawRectangle(MyPen, mAFTImage.Left - 1, mAFTImage.Top - 1, mAFTImage.Width + 2, mAFTImage.Height + 2)
+                        End Using
                         PipeIsSelected = True
                     End If
                 ElseIf view.Name = FORMVisual.DiagramVR.Name Then
@@ -283,8 +284,9 @@ Imports Northwoods.Go
                         ' In the VR view the red border marks the junction only when its
                         ' movable VR label is the sole selection.
                         If view.Selection.Count = 1 And view.Selection.Contains(DiagramVRLabel) Then
-                            Dim RedPen As New Pen(New SolidBrush(Color.Red), 2)
-                            g.DrawRectangle(RedPen, mAFTImage.Left - 1, mAFTImage.Top - 1, mAFTImage.Width + 2, mAFTImage.Height + 2)
+                            Using RedBrush As New SolidBrush(Color.Red), RedPen As New Pen(RedBrush, 2)
+                                g.DrawRectangle(RedPen, mAFTImage.Left - 1, mAFTImage.Top - 1, mAFTImage.Width + 2, mAFTImage.Height + 2)
+                            End Using
                         End If
                     End If
                 End If
@@ -323,11 +325,11 @@ Imports Northwoods.Go
                         ' The white border is drawn first under the dashed closed border, so
                         ' the gaps in the dash show white rather than the icon.
                         If ComponentData.WorkspacePref.ShowClosedJctBorder And AFTJunction.ModelStatus = 1 Then
-                            Dim ClosedPen As New Pen(New SolidBrush(ComponentData.WorkspacePref.ClosedJctColor), 2)
-                            Dim WhitePen As New Pen(New SolidBrush(Color.White), 2)
-                            ClosedPen.DashStyle = ComponentData.WorkspacePref.ClosedPipeStyle
-                            g.DrawRectangle(WhitePen, mAFTImage.Left + 1, mAFTImage.Top + 1, mAFTImage.Width - 2, mAFTImage.Height - 2)
-                            g.DrawRectangle(ClosedPen, mAFTImage.Left + 1, mAFTImage.Top + 1, mAFTImage.Width - 2, mAFTImage.Height - 2)
+                            Using ClosedBrush As New SolidBrush(ComponentData.WorkspacePref.ClosedJctColor), ClosedPen As New Pen(ClosedBrush, 2), WhiteBrush As New SolidBrush(Color.White), WhitePen As New Pen(WhiteBrush, 2)
+                                ClosedPen.DashStyle = ComponentData.WorkspacePref.ClosedPipeStyle
+                                g.DrawRectangle(WhitePen, mAFTImage.Left + 1, mAFTImage.Top + 1, mAFTImage.Width - 2, mAFTImage.Height - 2)
+                                g.DrawRectangle(ClosedPen, mAFTImage.Left + 1, mAFTImage.Top + 1, mAFTImage.Width - 2, mAFTImage.Height - 2)
+                            End Using
                         End If
                     Catch ex2 As Exception
                     End Try
