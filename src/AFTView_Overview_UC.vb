@@ -2,6 +2,7 @@ Imports Northwoods.Go
 
 Friend Class AFTView_Overview_UC
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
 
     Public Sub OVSelected(sender As Object, e As MouseEventArgs) Handles DiagramMap.MouseUp
         Dim d As AFTDiagram
@@ -35,8 +36,17 @@ Friend Class AFTView_Overview_UC
         Call SetFonts(Me)
         AftTrackBar1.ColorElapsedInner = SystemColors.ControlDark
         AftTrackBar1.ColorElapsedOuter = SystemColors.ControlDark
-        Dim iconCopy As New Bitmap(My.Resources.aft16_Window_Details)
-        Me.Icon = System.Drawing.Icon.FromHandle(iconCopy.GetHicon())
+        Using iconCopy As New Bitmap(My.Resources.aft16_Window_Details)
+            Dim hIcon As IntPtr = iconCopy.GetHicon()
+            Using tmpIcon As Icon = System.Drawing.Icon.FromHandle(hIcon)
+                Me.Icon = CType(tmpIcon.Clone(), Icon)
+            End Using
+            Try
+                DestroyIcon(hIcon)
+            Catch
+                ' No user32 under Mono: the handle stays, as it did before.
+            End Try
+        End Using
     End Sub
 
     Private Sub btnZoomToFit_Click(sender As Object, e As EventArgs) Handles btnZoomToFit.Click
