@@ -655,7 +655,7 @@ Partial Module ASME97Steam_Mod
                 CapJIdeal(9) = 3
                 SmallNIdeal(1) = -9.6927686500217
                 SmallNIdeal(2) = 10.086655968018
-                SmallNIdeal(3) = -0.005608761128302
+                SmallNIdeal(3) = -0.005608791128302
                 SmallNIdeal(4) = 0.071452738081455
                 SmallNIdeal(5) = -0.40710498223928
                 SmallNIdeal(6) = 1.4240819171444
@@ -972,7 +972,7 @@ Partial Module ASME97Steam_Mod
                 CapJ(3) = 3
                 CapJ(4) = 9
                 CapJ(5) = 3
-                SmallN(1) = -0.0012563183589592
+                SmallN(1) = -0.00012563183589592
                 SmallN(2) = 0.0021774678714571
                 SmallN(3) = -0.004594282089991
                 SmallN(4) = -3.9724828359569E-06
