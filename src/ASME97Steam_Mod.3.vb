@@ -228,8 +228,8 @@ Partial Module ASME97Steam_Mod
                 Pasme = GetPsat(Tasme)
                 ' At or above T1max the saturation line borders region 3, where density must be
                 ' found by iteration. For a mixture, liquid and vapor densities are solved
-                ' separately and blended linearly in density. For example, liquid 600, vapor 100
-                ' and fraction 0.25 give 600 + 0.25 * (100 - 600) = 475 kg/m3.
+                ' separately and blended linearly in specific volume. For example, liquid 600, vapor 100
+                ' and fraction 0.25 give 1 / (1/600 + 0.25 * (1/100 - 1/600)) = 266.7 kg/m3.
                 If Tasme >= T1max Then
                     'in P2-3 where saturation properties extend into region one above P3
                     'to find the 100% 2-phase property, need to calculate the value in both
@@ -239,7 +239,7 @@ Partial Module ASME97Steam_Mod
                         IterateToGetDasme(TemperatureProp, Property1Converted, stateSaturation, CurrentRegion, Pasme, Tasme, DensityValue)
                         DensityValueHighT = InitialDensityGuessPT_Region3(Pasme, Tasme, True, VaporState)
                         IterateToGetDasme(TemperatureProp, Property1Converted, stateSaturation, CurrentRegion, Pasme, Tasme, DensityValueHighT)
-                        Dasme = DensityValue + VaporFrac * (DensityValueHighT - DensityValue)
+                        Dasme = 1 / (1 / DensityValue + VaporFrac * (1 / DensityValueHighT - 1 / DensityValue))
                     Else  'only one region Calculation to perform
                         Dasme = InitialDensityGuessPT_Region3(Pasme, Tasme, True, stateSaturation)
                         IterateToGetDasme(TemperatureProp, Property1Converted, stateSaturation, CurrentRegion, Pasme, Tasme, Dasme)
@@ -259,7 +259,7 @@ Partial Module ASME97Steam_Mod
                         IterateToGetDasme(PressureProp, Property1Converted, stateSaturation, CurrentRegion, Pasme, Tasme, DensityValue)
                         DensityValueHighT = InitialDensityGuessPT_Region3(Pasme, Tasme, True, VaporState)
                         IterateToGetDasme(PressureProp, Property1Converted, stateSaturation, CurrentRegion, Pasme, Tasme, DensityValueHighT)
-                        Dasme = DensityValue + VaporFrac * (DensityValueHighT - DensityValue)
+                        Dasme = 1 / (1 / DensityValue + VaporFrac * (1 / DensityValueHighT - 1 / DensityValue))
                     Else  'only one region Calculation to perform
                         Dasme = InitialDensityGuessPT_Region3(Pasme, Tasme, True, stateSaturation)
                         IterateToGetDasme(PressureProp, Property1Converted, stateSaturation, CurrentRegion, Pasme, Tasme, Dasme)
@@ -391,7 +391,7 @@ Partial Module ASME97Steam_Mod
                                 Else
                                     'Region 5'
                                     'iteration...............
-                                    IterateToGetTamse(EnthalpyProp, Property2Converted, stateSaturation, CurrentRegion, Pasme, Tasme, Dasme)
+                                    IterateToGetTamse(EntropyProp, Property2Converted, stateSaturation, CurrentRegion, Pasme, Tasme, Dasme)
                                 End If
                             Case Else
                                 ErrorFlag = True
@@ -471,7 +471,7 @@ Partial Module ASME97Steam_Mod
                                 IterateToGetPasme(DensityProp, Property2Converted, stateSaturation, CurrentRegion, Pasme, Tasme, Dasme)
                             Case VolumeProp    'volume is first
                                 Dasme = 1 / Property2Converted
-                                IterateToGetPasme(DensityProp, Property2Converted, stateSaturation, CurrentRegion, Pasme, Tasme, Dasme)
+                                IterateToGetPasme(DensityProp, 1 / Property2Converted, stateSaturation, CurrentRegion, Pasme, Tasme, Dasme)
                             Case EnthalpyProp    'h is first
                                 'this is first one that uses a fancy iteration procedure
                                 IterateToGetPamseDasmeRegion3(EnthalpyProp, Property2Converted, Pasme, Tasme, Dasme)
