@@ -341,17 +341,17 @@ Partial Module ASME97Steam_Mod
                     End If
                 End If
 
-                ' The range check and saturation test run only below PC. At higher pressures the
-                ' value goes straight to the region 1/3/2 tests.
+                ' The range check runs at every pressure; the saturation test runs only below PC.
+                ' At higher pressures the value goes straight to the region 1/3/2 tests.
+                HLine2 = GetASME97PropertyResults(6, 0, 1, Pressure, TMIN, 1.0, 1.0)
+                HLine1 = GetASME97PropertyResults(6, 0, 2, Pressure, TMAX, 1.0, 1.0)
+                If PropertyValue < HLine2 Or PropertyValue > HLine1 Then
+                    ErrorFlag = True
+                    ErrorNumber = 9150
+                    GetRegion97_Pressure = 0
+                    Exit Function
+                End If
                 If Pressure < PC Then
-                    HLine2 = GetASME97PropertyResults(6, 0, 1, Pressure, TMIN, 1.0, 1.0)
-                    HLine1 = GetASME97PropertyResults(6, 0, 2, Pressure, TMAX, 1.0, 1.0)
-                    If PropertyValue < HLine2 Or PropertyValue > HLine1 Then
-                        ErrorFlag = True
-                        ErrorNumber = 9150
-                        GetRegion97_Pressure = 0
-                        Exit Function
-                    End If
                     TestValue = GetTsat(Pressure)
                     IterateToGetPsatTsat(1, Pressure, 0, 4, Pressure, TestValue, PSat, 1.0)
                     If ErrorNumber > 0 Then
@@ -615,7 +615,12 @@ Partial Module ASME97Steam_Mod
         Next
 
         If EndValue > 1 Then
-            'In this case we had two numbers and have to pick one
+            'In this case we had two numbers and have to pick one: the one nearer the incoming Tasme
+            If Abs(T(2) - Tasme) < Abs(T(1) - Tasme) Then
+                IterateNum = 2
+            Else
+                IterateNum = 1
+            End If
         Else
             IterateNum = 1
         End If
@@ -716,7 +721,7 @@ Partial Module ASME97Steam_Mod
         TnormCubedPlus55 = Abs(TNorm - 1) + q2_Darray(4)
         ExpTerm1 = 2 + (q2_Darray(5) / TnormCubedPlus55 ^ (3.0# / 5.0#))
 
-        If TnormCubedPlus55 >= 1.0# Then
+        If TNorm >= 1.0# Then
             ExpTerm2 = 1.0# / TnormCubedPlus55
         Else
             ExpTerm2 = q2_Darray(6) / TnormCubedPlus55 ^ (3.0# / 5.0#)
