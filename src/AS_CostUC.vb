@@ -394,9 +394,13 @@ Partial Friend Class AS_CostUC
 
         ' Current controls are transferred first, so whatever the file does not overwrite keeps
         ' the values shown on screen.
-        Call Transfer_OptimizationData()
-        Call ReadOptimizationControlFromFile(OptimizationData, filenum)
-        FileClose((filenum))
+        Try
+            Call Transfer_OptimizationData()
+            Call ReadOptimizationControlFromFile(OptimizationData, filenum)
+        Finally
+            FileClose((filenum))
+            Cursor.Current = System.Windows.Forms.Cursors.Default
+        End Try
         Call Load_OptimizationData()
 
         Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -1683,7 +1687,7 @@ Partial Friend Class AS_CostUC
         , TXT_InterestRate.TextChanged _
         , TXT_Life.TextChanged _
         , OPT_CostCalculate.CheckedChanged _
-        , OPT_CostCalculate.CheckedChanged
+        , OPT_CostNoCalculate.CheckedChanged
         ' Ignores radio buttons being unchecked. Sender.Checked is late bound, which needs Option
         ' Strict Off.
         If TypeOf Sender Is System.Windows.Forms.RadioButton AndAlso Not Sender.Checked Then Exit Sub
