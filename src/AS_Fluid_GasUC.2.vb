@@ -387,7 +387,7 @@ Partial Class AS_Fluid_GasUC
 
                         J = 0
 
-                        For NumNodes = LocalNode.FirstNode.Index To LocalNode.LastNode.Index
+                        For NumNodes = 0 To LocalNode.Nodes.Count - 1
 
                             J = J + 1
                             .AddMixtureItem()
