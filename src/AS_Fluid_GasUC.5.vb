@@ -25,8 +25,8 @@ Partial Friend Class AS_Fluid_GasUC
 				Mnum.Tag = "n1"
 				LocalListView.Items.Add(Mnum)
 			Case 1
-				LVW_AvailableFluids.Columns.Clear()
-				LVW_AvailableFluids.Columns.Add("Name", LVW_AvailableFluids.ClientRectangle.Width - System.Windows.Forms.SystemInformation.VerticalScrollBarWidth)
+				LocalListView.Columns.Clear()
+				LocalListView.Columns.Add("Name", LocalListView.ClientRectangle.Width - System.Windows.Forms.SystemInformation.VerticalScrollBarWidth)
 
 				For i As Integer = 1 To NumCustomFluids
 					With CustomFluidObj(i)
@@ -267,7 +267,11 @@ Partial Friend Class AS_Fluid_GasUC
 	End Sub
 
 	Private Sub SSTab_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles SSTab.SelectedPageChanged
-		Static PreviousTab As Integer = SSTab.SelectedIndex
+		Static PreviousTab As Integer = -1
+		If PreviousTab = -1 Then
+			_FRM_TabFolder_0.Enabled = False
+			_FRM_TabFolder_1.Enabled = False
+		End If
 
 		Select Case PreviousTab
 			Case 0
