@@ -78,7 +78,7 @@ Partial Friend Class AS_GSCGoalsUC
 
         If result = MsgBoxResult.Cancel Or result = 0 Then LoadGSCGoals()
 
-        System.Windows.Forms.Cursor.Current = Cursors.Default
+        Cursor = Cursors.Default
 
     End Sub
 
