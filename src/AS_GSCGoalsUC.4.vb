@@ -527,7 +527,7 @@ Partial Friend Class AS_GSCGoalsUC
                     .TextMatrix(Row, 7) = UnitText
                 End If
                 'mark objects 6 and 7 for editing
-                .Cell(CellPropertySettings.flexcpData, Row, 6, Row, 6) = "0"
+                .Cell(CellPropertySettings.flexcpData, Row, 6, Row, 6) = "1"
                 .Cell(CellPropertySettings.flexcpData, Row, 7, Row, 7) = "1"
 
                 'Object 12
