@@ -258,7 +258,7 @@ Err_Renamed:
                             .Cell(CellPropertySettings.flexcpData, Row, 11, Row, 11) = "0"
 
                             'update goal type and props controls if special constant, or goal type has changed
-                            If .TextMatrix(Row, 3) >= PipeConstant Then
+                            If .TextMatrix(Row, 3) <> GroupMaxMinConstant AndAlso .TextMatrix(Row, 3) <> GroupSumConstant Then
                                 'only need to check these if type switched to custom group goal
                                 .TextMatrix(Row, 6) = ""
 
@@ -284,7 +284,12 @@ Err_Renamed:
                                     Loop
                                     .TextMatrix(Row, 4) = GetGSCGoalText(GoalType, GoalIndex)
                                     .Cell(CellPropertySettings.flexcpData, Row, 4, Row, 4) = "1"
-                                    .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GetGSCGoalUnitType(GoalType, GoalIndex, False), ComponentData.ParameterData.PreferredUnits(GetGSCGoalUnitType(GoalType, GoalIndex, False)))
+                                    Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, False)
+                                    If GoalUnitType >= 0 Then
+                                        .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
+                                    Else
+                                        .TextMatrix(Row, 7) = "None"
+                                    End If
                                     .Cell(CellPropertySettings.flexcpData, Row, 7, Row, 7) = "1"
                                     .TextMatrix(Row, 5) = GreaterConstant
                                     .Cell(CellPropertySettings.flexcpData, Row, 5, Row, 5) = "1"
@@ -528,7 +533,12 @@ Err_Renamed:
 
                         'get new goal text for the new type
                         .TextMatrix(Row, 4) = GetGSCGoalText(GoalType, GoalIndex)
-                        .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GetGSCGoalUnitType(GoalType, GoalIndex, IsDifferentialGoal(Row)), ComponentData.ParameterData.PreferredUnits(GetGSCGoalUnitType(GoalType, GoalIndex, IsDifferentialGoal(Row))))
+                        Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, IsDifferentialGoal(Row))
+                        If GoalUnitType >= 0 Then
+                            .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
+                        Else
+                            .TextMatrix(Row, 7) = "None"
+                        End If
 
                     End If
 
