@@ -46,6 +46,7 @@ Partial Friend Class AS_GSCGoalsUC
 
         TempCursor = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
+        Try
 
         ' The edited cell is kept in fields so it can be used after this handler returns.
         FilledGoalRow = e.Row
@@ -229,10 +230,13 @@ Partial Friend Class AS_GSCGoalsUC
                         If exceedsHeightFlag Then CMB_GoalEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
                     End If
                 Next
+                g.Dispose()
             End If
         End If
 
-        Cursor.Current = TempCursor
+        Finally
+            Cursor.Current = TempCursor
+        End Try
     End Sub
 
     Private Sub GRD_Goals_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_Goals.MouseUp
@@ -273,7 +277,9 @@ Partial Friend Class AS_GSCGoalsUC
         ' controls; otherwise an earlier darkened image would be captured and darkened again.
         PictureBox1.Visible = False
         PNL_NoPipesJcts.Visible = False
+        Dim OldImage As System.Drawing.Image = PictureBox1.Image
         PictureBox1.Image = Graphics.DarkenImage(Graphics.CaptureControlAsImage(Me), 50)
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         PictureBox1.Visible = True
         ' Docking fills the control, so the darkened capture covers every control beneath it.
         PictureBox1.Dock = DockStyle.Fill
@@ -304,6 +310,7 @@ Partial Friend Class AS_GSCGoalsUC
         End With
         ' Shown modally, so the panel cannot be edited while the list is open.
         InfoForm.ShowDialog()
+        InfoForm.Dispose()
     End Sub
 
 #End Region
