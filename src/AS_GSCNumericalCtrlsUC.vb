@@ -299,7 +299,7 @@ Partial Class AS_GSCNumericalCtrlsUC
     End Sub
 
     Private Sub mEditGrid_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mEditGrid.ItemClicked
-        Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+        Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim Assoc As Integer
 
         Select Case e.ClickedItem.Name
@@ -541,7 +541,7 @@ Partial Class AS_GSCNumericalCtrlsUC
             CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem( _
                 CommonNumbers.NearLong(.DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal, True), True)
             If CMB_GoalSeekingMethod.SelectedIndex < 0 Then
-                CMB_GoalSeekingMethod.SelectedItem = 0 'Default to Goal Seek Method
+                CMB_GoalSeekingMethod.SelectedIndex = CMB_GoalSeekingMethod.RENVEVIAListGetIndex(0) 'Default to Goal Seek Method
             End If
             CMB_SearchMethod.RENVEVIAListSetSelectedItem( _
                 CommonNumbers.NearLong(.DOTCtrlData(Optimization_Mod.DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal, True), True)
@@ -1060,6 +1060,7 @@ Partial Class AS_GSCNumericalCtrlsUC
         ' A UCancel of -1 leaves before bhl or the controls are touched.
         CheckINIFile(UCancel)
         If UCancel = -1 Then
+            LBL_Description.Visible = True
             Exit Sub
         End If
 
