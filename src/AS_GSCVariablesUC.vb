@@ -546,6 +546,7 @@ Partial Friend Class AS_GSCVariablesUC
         If OverwriteGSCFlag = 1 Or OverwriteGSCFlag = 0 Then
             LoadGSCVariables()
         End If
+        Me.Cursor = Cursors.Default
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
@@ -986,7 +987,7 @@ Partial Friend Class AS_GSCVariablesUC
                     ReDim CBListValues(MaxIndex + 1)
                     For i = 0 To MaxIndex
                         If IsValidVariableForApp(0, i) = True Then
-                            CBListValues(i) = GetGSCVarText(JctType, i)
+                            CBListValues(n) = GetGSCVarText(JctType, i)
                             n = n + 1
                         End If
                     Next i
@@ -1685,6 +1686,7 @@ Partial Friend Class AS_GSCVariablesUC
             CMB_VariableEditor.Items.Clear()
             Select Case e.Col
                 Case grdVarColEnum.grdVarColApply
+                    System.Windows.Forms.Cursor.Current = CursorSave
                     Exit Sub
                 Case grdVarColEnum.grdVarColObjType
                     CMB_VariableEditor.Items.AddRange(BuildComboListVariableObjects().Split("|"c))
@@ -1739,6 +1741,7 @@ Partial Friend Class AS_GSCVariablesUC
                         End If
                     End If
                 Next
+                itemsGraphics.Dispose()
             End If
         End If
 
@@ -1956,7 +1959,9 @@ Partial Friend Class AS_GSCVariablesUC
         PictureBox1.Visible = False
         PNL_NoPipesJcts.Visible = False
 
+        Dim OldImage As System.Drawing.Image = PictureBox1.Image
         PictureBox1.Image = Graphics.DarkenImage(Graphics.CaptureControlAsImage(Me), 50)
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         PictureBox1.Visible = True
         PictureBox1.Dock = DockStyle.Fill
 
@@ -1991,5 +1996,6 @@ Partial Friend Class AS_GSCVariablesUC
         End With
 
         winToOpen.ShowDialog()
+        winToOpen.Dispose()
     End Sub
 End Class
