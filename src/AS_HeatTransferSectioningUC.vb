@@ -77,6 +77,7 @@ Public Class AS_HeatTransferSectioningUC
 
         End With
 
+        Return True
 
     End Function
 
