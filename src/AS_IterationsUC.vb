@@ -403,6 +403,8 @@ Friend Class AS_IterationsUC
             ' AutoDetect
             If .MaxIterBetweenFlowChangeLowering > 0 Then
                 TXT_AutoDetect.Text = ToSTR(.MaxIterBetweenFlowChangeLowering)
+            Else
+                TXT_AutoDetect.Text = ""
             End If
 
         End With
@@ -455,6 +457,7 @@ Friend Class AS_IterationsUC
 		Else
 			HideControlUndefinedIcon(TXT_FlowRelaxation)
 			HideControlUndefinedIcon(TXT_PressureRelaxation)
+			HideControlUndefinedIcon(TXT_ResistanceRelaxation)
 		End If
 
 		If Not ValueOK(TXT_MaxIterations.Text, 0, False, System.Int32.MaxValue, True, ValidationDataType.Int) Then
@@ -475,7 +478,7 @@ Friend Class AS_IterationsUC
 		Else
 			HideControlUndefinedIcon(TXT_LocalIterations)
 		End If
-		If Not ValueOK(TXT_LocalIterationTolerance.Text, 0, False, System.Int32.MaxValue, True, ValidationDataType.Int) Then
+		If Not ValueOK(TXT_LocalIterationTolerance.Text, 0, False, System.Int32.MaxValue, True, ValidationDataType.Float) Then
 			ShowControlUndefinedIcon(TXT_LocalIterationTolerance, System.Windows.Forms.ArrowDirection.Right, Nothing, "")
 		Else
 			HideControlUndefinedIcon(TXT_LocalIterationTolerance)
@@ -581,8 +584,8 @@ Friend Class AS_IterationsUC
             If Not String.IsNullOrEmpty(TXT_AutoDetect.Text) Then
                 .MaxIterBetweenFlowChangeLowering = CInteger(TXT_AutoDetect.Text, False)
             Else
-                ' An empty box stores 0, and Load_SolutionData skips values of 0 or less, so the
-                ' box stays empty on reload.
+                ' An empty box stores 0, and Load_SolutionData shows values of 0 or less as an
+                ' empty box on reload.
                 .MaxIterBetweenFlowChangeLowering = 0
             End If
 
