@@ -252,7 +252,7 @@ Partial Class AS_ParametricStudyUC
                 _focusedDependent = Nothing
                 PIC_ObjUndefined.Visible = False
             Case ParameterDataViewItem.ParametricTypes.IndependentCollection
-                If _paramManager.SelectedStudy.Independents.Count >= focusedData.PrimaryIndex - 1 Then
+                If _paramManager.SelectedStudy.Independents.Count > focusedData.PrimaryIndex Then
                     _focusedIndependentCollection = _paramManager.SelectedStudy.Independents(focusedData.PrimaryIndex)
                 Else
                     'no real item to focus on, this may be a drop row
@@ -265,9 +265,9 @@ Partial Class AS_ParametricStudyUC
             ' A top-level Independent is also read from Children(ChildIndex) of its collection, so
             ' both row kinds address the model the same way.
             Case ParameterDataViewItem.ParametricTypes.Independent, ParameterDataViewItem.ParametricTypes.IndependentChild
-                If _paramManager.SelectedStudy.Independents.Count >= focusedData.PrimaryIndex - 1 Then
+                If _paramManager.SelectedStudy.Independents.Count > focusedData.PrimaryIndex Then
                     _focusedIndependentCollection = _paramManager.SelectedStudy.Independents(focusedData.PrimaryIndex)
-                    If _focusedIndependentCollection.Children.Count >= focusedData.ChildIndex - 1 Then
+                    If _focusedIndependentCollection.Children.Count > focusedData.ChildIndex Then
                         _focusedIndependent = _paramManager.SelectedStudy.Independents(focusedData.PrimaryIndex).Children(focusedData.ChildIndex)
                     Else
                         'no real item to focus on, this may be a drop row
@@ -283,7 +283,7 @@ Partial Class AS_ParametricStudyUC
                 _focusedIndependentCollection = Nothing
                 _focusedIndependent = Nothing
 
-                If _paramManager.SelectedStudy.Dependents.Count >= focusedData.PrimaryIndex - 1 Then
+                If _paramManager.SelectedStudy.Dependents.Count > focusedData.PrimaryIndex Then
                     _focusedDependent = _paramManager.SelectedStudy.Dependents(focusedData.PrimaryIndex)
                 Else
                     'no real item to focus on, this may be a drop row
