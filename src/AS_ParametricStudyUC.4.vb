@@ -235,8 +235,8 @@ Partial Friend Class AS_ParametricStudyUC
                 For Each tag As KeyValuePair(Of Integer, Boolean) In jctTags
                     ' AndAlso binds tighter than OrElse, so this reads: not internally typed, or
                     ' internally typed and its junction type is in InternalJunctionTypes.
-                    ' Tag.Value is not checked here, unlike the pipe branch.
-                    If Not AFTAPIParameters.APIParamObjInfos(apiParam.ObjectType).IsInternallyTypedJunction OrElse AFTAPIParameters.APIParamObjInfos(apiParam.ObjectType).IsInternallyTypedJunction AndAlso AFTAPIParameters.APIParamObjInfos(apiParam.ObjectType).InternalJunctionTypes.Contains(CType(ComponentData.JctTagRegister.GetJctTypeFromTag(tag.Key), GlobalDeclarations.JunctionTypeEnum)) Then
+                    ' Only tags whose flag is True are listed, as in the pipe branch.
+                    If tag.Value AndAlso (Not AFTAPIParameters.APIParamObjInfos(apiParam.ObjectType).IsInternallyTypedJunction OrElse AFTAPIParameters.APIParamObjInfos(apiParam.ObjectType).IsInternallyTypedJunction AndAlso AFTAPIParameters.APIParamObjInfos(apiParam.ObjectType).InternalJunctionTypes.Contains(CType(ComponentData.JctTagRegister.GetJctTypeFromTag(tag.Key), GlobalDeclarations.JunctionTypeEnum))) Then
                         ids.Add(tag.Key, New IndexNamePair With {.Index = tag.Key, .Name = tag.Key.ToString})
                     End If
                 Next
@@ -266,7 +266,8 @@ Partial Friend Class AS_ParametricStudyUC
     End Function
     ''' <summary>
     ''' Like the junction branch above, but it lists only tags whose flag is True and whose junction
-    ''' type equals junctionType. The current ObjectTag gets the same "*" fallback.
+    ''' type equals junctionType, with no internal-type check. The current ObjectTag gets the same
+    ''' "*" fallback.
     ''' </summary>
     Private Function GetSpecificJunctionObjectIdentifiers(ByVal apiParam As Parametric.APIParameter, ByVal junctionType As GlobalDeclarations.JunctionTypeEnum) As Dictionary(Of Integer, IndexNamePair)
         Dim jctTags As Dictionary(Of Integer, Boolean) = ComponentData.JctTagRegister.GetTagDictionary(False, True)
