@@ -159,8 +159,8 @@ Partial Class AS_ParametricStudyUC
                 ' Only one icon is shown on the increment box. It reports the first failing rule:
                 ' non-zero, then direction, then evaluation count.
                 If ValidCount Then
-                    If ValidDir Then
-                        If ValidCnt Then
+                    If ValidDir OrElse Not (ValidStart AndAlso ValidStop) Then
+                        If ValidCnt OrElse Not (ValidStart AndAlso ValidStop) Then
                             Graphics.HideControlUndefinedIcon(TXT_DistributionControlValue)
                             If Not SuppressTransfer Then _focusedIndependent.Distribution.Increment = Increment
                         Else
