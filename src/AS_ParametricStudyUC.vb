@@ -322,6 +322,7 @@ Partial Friend Class AS_ParametricStudyUC
             Else
                 loop1 = False
             End If
+            Add_Window.Dispose()
         Loop While loop1
 
         ' The new study becomes the selected one, and the reload then shows it in the combo box
@@ -375,6 +376,7 @@ Partial Friend Class AS_ParametricStudyUC
             Else
                 loop1 = False
             End If
+            Add_Window.Dispose()
         Loop While loop1
 
         If nameOK = True Then
@@ -406,14 +408,18 @@ Partial Friend Class AS_ParametricStudyUC
     Private Sub BTN_DuplicateSelectedStudy_Click(sender As Object, e As EventArgs) Handles BTN_DuplicateSelectedStudy.Click
         Dim selectedStudy As IndexNamePair = CType(CMB_SelectedStudy.SelectedItem, IndexNamePair)
         If selectedStudy Is Nothing Then Exit Sub
+        Dim copyName As String = "(Copy) " & selectedStudy.Name
+        Do While _paramManager.Studies.Any(Function(s) s.Name = copyName)
+            copyName = "(Copy) " & copyName
+        Loop
         _paramManager.AddAndSelectNewStudy("(Copy)")
         ' The source is located through selectedStudy.Index, which was read before the new study
         ' was added.
         _paramManager.SelectedStudy.CopyMeFrom(_paramManager.Studies(selectedStudy.Index))
         ' The name is set after CopyMeFrom, so whatever the copy writes, the result is named
-        ' "(Copy) " followed by the source name. The "(Copy)" passed to AddAndSelectNewStudy is
-        ' only a placeholder.
-        _paramManager.SelectedStudy.Name = "(Copy) " & selectedStudy.Name
+        ' "(Copy) " followed by the source name, repeated until no other study has that name. The
+        ' "(Copy)" passed to AddAndSelectNewStudy is only a placeholder.
+        _paramManager.SelectedStudy.Name = copyName
         LoadStudySelectionValues()
     End Sub
 
