@@ -330,13 +330,15 @@ Public Class AS_PressureTemperatureLimitsUC
             ' unit, the default is recomputed from deg. R instead of converting the shown text, so
             ' repeated unit switches do not pile up rounding. If the shown text does not parse
             ' back to exactly this value, the user-value path below is taken.
-            If Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CurrentTempUnits) = CommonNumbers.CSingle(TXT_MaximumTemperatureLimit.Text) Then
+            If String.IsNullOrEmpty(TXT_MaximumTemperatureLimit.Text) Then
+            ElseIf Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CurrentTempUnits) = CommonNumbers.CSingle(TXT_MaximumTemperatureLimit.Text) Then
                 TXT_MaximumTemperatureLimit.Text = Units_Mod.ConvertTemperature(DefaultTempMax, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText).ToString("G8")
             Else
                 TXT_MaximumTemperatureLimit.Text = (Units_Mod.ConvertTemperature(CommonNumbers.CSingle(TXT_MaximumTemperatureLimit.Text), CurrentTempUnits, CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText).ToString("G7"))
             End If
 
-            If Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CurrentTempUnits) = CommonNumbers.CSingle(TXT_MinimumTemperatureLimit.Text) Then
+            If String.IsNullOrEmpty(TXT_MinimumTemperatureLimit.Text) Then
+            ElseIf Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CurrentTempUnits) = CommonNumbers.CSingle(TXT_MinimumTemperatureLimit.Text) Then
                 Dim ToTempmin As Single
                 ToTempmin = Units_Mod.ConvertTemperature(DefaultTempMin, "deg. R", CMB_TemperatureLimitUnits.RENVEVIAListSelectedNameText)
                 ' The fixed text is needed because CDbl(0.00001!) is 9.99999974737875E-06. Rounded
@@ -367,7 +369,8 @@ Public Class AS_PressureTemperatureLimitsUC
         If LoadFlag = False Then
 
 
-            If Units_Mod.ConvertPressure(DefaultPresMax, "psia", CurrentPresUnits) = CommonNumbers.CSingle(TXT_MaximumPressureLimit.Text) Then
+            If String.IsNullOrEmpty(TXT_MaximumPressureLimit.Text) Then
+            ElseIf Units_Mod.ConvertPressure(DefaultPresMax, "psia", CurrentPresUnits) = CommonNumbers.CSingle(TXT_MaximumPressureLimit.Text) Then
                 ' Rounding to 12 places removes the digits added by widening Single to Double
                 ' before the value is shown.
                 TXT_MaximumPressureLimit.Text = System.Math.Round(CDbl(Units_Mod.ConvertPressure(DefaultPresMax, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText)), 12).ToString()
@@ -375,7 +378,8 @@ Public Class AS_PressureTemperatureLimitsUC
                 TXT_MaximumPressureLimit.Text = Units_Mod.ConvertPressure(CommonNumbers.CSingle(TXT_MaximumPressureLimit.Text), CurrentPresUnits, CMB_PressureLimitUnits.RENVEVIAListSelectedNameText).ToString("G7")
             End If
 
-            If Units_Mod.ConvertPressure(DefaultPresMin, "psia", CurrentPresUnits) = CommonNumbers.CSingle(TXT_MinimumPressureLimit.Text) Then
+            If String.IsNullOrEmpty(TXT_MinimumPressureLimit.Text) Then
+            ElseIf Units_Mod.ConvertPressure(DefaultPresMin, "psia", CurrentPresUnits) = CommonNumbers.CSingle(TXT_MinimumPressureLimit.Text) Then
                 Dim ToPresMin As Single
                 ToPresMin = Units_Mod.ConvertPressure(DefaultPresMin, "psia", CMB_PressureLimitUnits.RENVEVIAListSelectedNameText)
                 ' CDbl(0.001!) is about 0.001000000047497. Rounded to 12 places that shows as
