@@ -268,8 +268,9 @@ Partial Class AS_SolutionMethodUC
 
     ''' <summary>
     ''' Checks only the numeric value cells. An empty entry is accepted. Text must parse as a Single
-    ''' in the current culture and be greater than 0, matching the &gt; 0 test FillAdvancedGrid
-    ''' applies to stored values. Setting e.Cancel keeps the editor open for a new entry.
+    ''' in the current culture and be greater than 0 and no greater than 1, matching the (0, 1]
+    ''' test FillAdvancedGrid applies to stored values. Setting e.Cancel keeps the editor open for a
+    ''' new entry.
     ''' </summary>
     Private Sub GRD_AdvancedParams_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_AdvancedParams.ValidateEdit
         Dim Variable As Single
@@ -287,8 +288,8 @@ Partial Class AS_SolutionMethodUC
                                 ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                                 e.Cancel = True
                             Else
-                                If Variable <= 0 Then
-                                    Message = "The tolerance must be greater than 0. Please enter a new tolerance."
+                                If Variable <= 0 Or Variable > 1 Then
+                                    Message = "The tolerance must be greater than 0 and no greater than 1. Please enter a new tolerance."
                                     ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                                     e.Cancel = True
                                 End If
