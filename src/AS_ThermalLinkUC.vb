@@ -82,6 +82,7 @@ Partial Public Class AS_ThermalLinkUC
 
         LBL_HeatRateTolerance.Visible = False
         TXT_HeatRateTolerance.Visible = False
+        TXT_HeatRateTolerance.Text = CStr(HXLinkManager.RelativeHeatRateTolerance)
 
         LBL_HeatRateImbalanceInfo.Visible = False
 
@@ -110,7 +111,9 @@ Partial Public Class AS_ThermalLinkUC
             ' ValidateControlInputs.
             .RelativeHeatRateTolerance = CommonNumbers.CSingle(TXT_HeatRateTolerance.Text)
             ' Links are cleared and then added again one per row. The loop at 397 reads .Item(i)
-            ' for grid row i, so it relies on the links being added in row order.
+            ' for grid row i, so it relies on the links being added in row order. This happens
+            ' only while the grid is in use.
+            If GRD_Links.Visible Then
             .ClearLinks()
             With GRD_Links
                 For RowIndex = 1 To .Rows - 1
@@ -151,6 +154,7 @@ Partial Public Class AS_ThermalLinkUC
                     End With
                 Next
             End With
+            End If
 
             ' This must run before the loop below, because it fills gridUndefinedExplanations. A
             ' visible "could not connect" label is treated as having no connection.
