@@ -474,7 +474,7 @@ Partial Friend Class AS_ToleranceUC
 
         If DataBlockToTransfer = SolutionControlDataBlock.All Or
            DataBlockToTransfer = SolutionControlDataBlock.Tolerance Then
-            TransferTolerance(CompleteDefinitionPressTol)
+            TransferTolerance(CompleteDefinition)
         End If
 
 
