@@ -453,10 +453,10 @@ Friend Class AS_TransientDurationUC_Fathom
         End If
 
 
-        ' The step is also flagged when the computed total reads "0".
+        ' The step is also flagged when the computed total is 1 or less.
         If Not ValueOK(TXT_TimeStepSize.Text,
                        "0", False,
-                       Single.MaxValue, True, CommonNumbers.ValidationDataType.Float) OrElse LBL_TotalTimeSteps.Text = "0" Then
+                       Single.MaxValue, True, CommonNumbers.ValidationDataType.Float) OrElse (IsNumeric(LBL_TotalTimeSteps.Text) AndAlso CDbl(LBL_TotalTimeSteps.Text) <= 1) Then
             ShowControlUndefinedIcon(TXT_TimeStepSize, ArrowDirection.Right, Nothing, "")
         Else
             HideControlUndefinedIcon(TXT_TimeStepSize)
@@ -493,7 +493,7 @@ Friend Class AS_TransientDurationUC_Fathom
             End If
             If Not ValueOK(Me.TXT_MaxIterations.Text,
                            "0", False,
-                           Integer.MaxValue, True, CommonNumbers.ValidationDataType.Float) Then
+                           Integer.MaxValue, True, CommonNumbers.ValidationDataType.Int) Then
                 ShowControlUndefinedIcon(TXT_MaxIterations, ArrowDirection.Right, Nothing, "")
             Else
                 HideControlUndefinedIcon(TXT_MaxIterations)
