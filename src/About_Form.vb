@@ -173,6 +173,7 @@ Friend Class About_Form
             If Not String.IsNullOrEmpty(Str) Then Str = Str & ", "
             Str = Str & "ANS"
         End If
+        Dim FirstModules As String = Str
 
         If Not String.IsNullOrEmpty(Str) Then
             Str = "Active Modules: " & Str
@@ -182,7 +183,7 @@ Friend Class About_Form
 
         LBL_Modules.Text = Str
 
-        Str = ""
+        Str = FirstModules
         ' The separator is added only once Str already holds a name, so there is never a leading
         ' comma. For example, SSL and PFA both enabled gives "Active Modules: SSL, PFA".
         If (GlobalDeclarations.SSLEnabled) Then
