@@ -168,7 +168,7 @@ Namespace AnalysisSetup
                             If Not LocalFluidData.ProjectFluid(1).NSLScaleIDUnits = .LocalFluidData.ProjectFluid(1).NSLScaleIDUnits Then
                                 Return False
                             End If
-                        Else
+                        ElseIf LocalFluidData.NumberOfProjectFluids > 0 Or .LocalFluidData.NumberOfProjectFluids > 0 Then
                             Return False
                         End If
                     End If
