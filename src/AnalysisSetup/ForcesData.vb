@@ -174,7 +174,7 @@ Friend Class GoalSeekData
         If GoalSeekControl.DOTCtrlData(DOTindex.MaxFuncCalls).ParamVal <> 3.0# Then Return Status.OptionalUserDefined
         If GoalSeekControl.DOTCtrlData(DOTindex.MaxSubIterations).ParamVal <> 50.0# Then Return Status.OptionalUserDefined
         If GoalSeekControl.DOTCtrlData(DOTindex.MaxSubIterDivisor).ParamVal <> 3.0# Then Return Status.OptionalUserDefined
-        If GoalSeekControl.DOTCtrlData(DOTindex.GoalWght).ParamVal <> -1.0# Then Return Status.OptionalUserDefined
+        If GoalSeekControl.DOTCtrlData(DOTindex.BetaDivisor).ParamVal <> -1.0# Then Return Status.OptionalUserDefined
         If GoalSeekControl.DOTCtrlData(DOTindex.MaxAllowFeasSubIter).ParamVal <> 1000.0# Then Return Status.OptionalUserDefined
         If GoalSeekControl.DOTCtrlData(DOTindex.UnattnProgresTerm).ParamVal <> 1.0# Then Return Status.OptionalUserDefined
         If GoalSeekControl.DOTCtrlData(DOTindex.PrintLevel).ParamVal <> 0.0# Then Return Status.OptionalUserDefined
