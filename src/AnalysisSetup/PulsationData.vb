@@ -98,6 +98,8 @@ Friend Class PulsationData
                                     Return False
                                 ElseIf localPFAParameters.PFAUserPulseMagnitudeValue <> .PFAUserPulseMagnitudeValue Then
                                     Return False
+                                ElseIf localPFAParameters.PFAPulseMagnitudeType = PFAParamsStruct.PulseMagnitudeType.UserSpecified AndAlso localPFAParameters.PFAPulseMagnitudeUnits <> .PFAPulseMagnitudeUnits Then
+                                    Return False
                                 End If
                             Case pulsationFreqAnalysisModeEnum.SteadyStatePulsation
                                 If localPFAParameters.UsePulsationSteadying <> .UsePulsationSteadying Then
@@ -188,6 +190,9 @@ Friend Class PulsationData
                                     ' is needed so that both branches of If share the type Object.
                                     strDifferences.AppendLine(GetDifferenceStringForInput("Pulse Applied At", CStr(If(.localPFAParameters.PFAPulseLocationTag = 0, "Undefined", CObj(.localPFAParameters.PFAPulseLocationTag))), CStr(If(localPFAParameters.PFAPulseLocationTag = 0, "Undefined", CObj(localPFAParameters.PFAPulseLocationTag)))))
                                 End If
+                                If localPFAParameters.MinNumFequencySamples <> .localPFAParameters.MinNumFequencySamples Then
+                                    strDifferences.AppendLine(GetDifferenceStringForInput("Minimum Number of Frequency Samples", CStr(.localPFAParameters.MinNumFequencySamples), CStr(localPFAParameters.MinNumFequencySamples)))
+                                End If
                                 If localPFAParameters.PFACutoffFequencyType <> .localPFAParameters.PFACutoffFequencyType Then
                                     strDifferences.AppendLine(GetDifferenceStringForInput("Cutoff Frequency Type", If(.localPFAParameters.PFACutoffFequencyType = pfacutofftypeEnum.pfacutofftypePDPump, "Calculated", "User-Specified"), If(localPFAParameters.PFACutoffFequencyType = pfacutofftypeEnum.pfacutofftypePDPump, "Calculated", "User-Specified")))
                                 Else
@@ -229,6 +234,9 @@ Friend Class PulsationData
                             Case pulsationFreqAnalysisModeEnum.SteadyStatePulsation
                                 If localPFAParameters.UsePulsationSteadying <> .localPFAParameters.UsePulsationSteadying Then
                                     strDifferences.AppendLine(GetDifferenceStringForInput("Use Pulsation Steadying", CStr(.localPFAParameters.UsePulsationSteadying), CStr(localPFAParameters.UsePulsationSteadying)))
+                                End If
+                                If localPFAParameters.MinNumFequencySamples <> .localPFAParameters.MinNumFequencySamples Then
+                                    strDifferences.AppendLine(GetDifferenceStringForInput("Minimum Number of Frequency Samples", CStr(.localPFAParameters.MinNumFequencySamples), CStr(localPFAParameters.MinNumFequencySamples)))
                                 End If
 
                                 If localPFAParameters.PFAPulseSource <> .localPFAParameters.PFAPulseSource Then
