@@ -362,7 +362,7 @@ Namespace AnalysisSetup
                     limitsString &= vbNewLine & "Minimum Pressure = N/A"
                 End If
 
-                If UnitsExist(.MaxMinPressureLimitUnits) Then limitsString &= vbNewLine & "(" & .MaxMinPressureLimitUnits & ")"
+                If UnitsExist(.MaxMinPressureLimitUnits) Then limitsString &= vbNewLine & "(psia)"
 
                 If Not .MaxTemperatureLimit = -10000 Then
                     limitsString &= vbNewLine & "Maximum Temperature = " & CStr(CSingle(ConvertTemperature(.MaxTemperatureLimit, .MaxMinTemperatureLimitUnits, "deg. R"), False, False))
@@ -376,7 +376,7 @@ Namespace AnalysisSetup
                     limitsString &= vbNewLine & "Minimum Temperature = N/A"
                 End If
 
-                If UnitsExist(.MaxMinTemperatureLimitUnits) Then limitsString &= vbNewLine & "(" & .MaxMinTemperatureLimitUnits & ")"
+                If UnitsExist(.MaxMinTemperatureLimitUnits) Then limitsString &= vbNewLine & "(deg. R)"
 
             End With
 
