@@ -117,6 +117,10 @@ Friend Class TransientData : Inherits DataSection
                 ' than DGCM gives "N/A" on both sides, so a change in reference pressure or its
                 ' units only counts as a difference while DGCM is selected.
                 If (.VoidReferenceString <> VoidReferenceString) Then Return False
+                ' The filling gas properties are compared regardless of the selected model.
+                If .bhk.FillingGasMolecularWeight <> Me.bhk.FillingGasMolecularWeight Then Return False
+                If .bhk.FillingGasIsentropicExpansionFactor <> Me.bhk.FillingGasIsentropicExpansionFactor Then Return False
+                If .bhk.FillingGasPolytropicConstant <> Me.bhk.FillingGasPolytropicConstant Then Return False
                 ' The Filling ATR settings are likewise compared regardless of the selected model.
                 If .bhk.FillingATRPressureTolType <> Me.bhk.FillingATRPressureTolType Then Return False
                 If .bhk.FillingATRPressureAbsTol <> Me.bhk.FillingATRPressureAbsTol Then Return False
