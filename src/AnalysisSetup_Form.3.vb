@@ -209,7 +209,6 @@ Partial Public Class AnalysisSetup_Form
         End If
 
         TIM_Highlight.Start()
-        TIM_RefreshStatus.Start()
 
         If Not (SSLEnabled And ViewingPipeProperties) Then
             TIM_RefreshStatus.Start()
@@ -284,14 +283,14 @@ Partial Public Class AnalysisSetup_Form
 
     Private Sub AccordionElementClicked(sender As Object, e As EventArgs)
 
-        ' Status refresh is paused while sections switch. It restarts at the end unless slurry is
-        ' enabled while viewing pipe properties.
-        TIM_RefreshStatus.Stop()
         Dim TransferSuccess As Boolean = True
         Dim LastSection As Section = CType(AccordionControl.Tag.Tag, Section)
         ' The highlight is cleared even when the same section is clicked again or saving fails.
         HighlightSection.Item(sender) = False
         If LastSection = sender.Tag Then Exit Sub
+        ' Status refresh is paused while sections switch. It restarts at the end unless slurry is
+        ' enabled while viewing pipe properties.
+        TIM_RefreshStatus.Stop()
         Dim LastElement As AccordionControlElement = CType(AccordionControl.Tag, AccordionControlElement)
         ' If the outgoing section's data cannot be transferred, Tag keeps the old element, so the
         ' user stays on that section.
