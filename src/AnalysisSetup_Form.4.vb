@@ -508,6 +508,7 @@ Partial Public Class AnalysisSetup_Form
       Case AnalysisSetup.Status.OptionalDefault
         'No additional icon
     End Select
+    SRC.Dispose()
     Return ResultBMP
 
   End Function
