@@ -36,6 +36,7 @@ Partial Public Class AnalysisSetup_Form
 
         End Select
 
+        G.Dispose()
         Return Img
 
     End Function
