@@ -62,7 +62,7 @@ Partial Class AnalysisSetup_Form
                     ACC_SlurryModel.Visible = False
                     ACC_SlurrySolids.Visible = False
                     If GlobalDeclarations.EnableJalbeliaFeatures Then
-                        ACC_SlurryModel.Text = "Slurry Data"
+                        ACC_SlurryDefinition.Text = "Slurry Data"
                         GRP_FluidProperties.Elements.Remove(ACC_SlurryDefinition)
                         GRP_FluidProperties.Elements.Insert(GRP_FluidProperties.Elements.IndexOf(ACC_Fluid) + 1, ACC_SlurryDefinition)
                     End If
