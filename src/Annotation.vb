@@ -762,6 +762,11 @@ Friend Class Annotation
             Dim PI, TrueY2Val As Integer
             If AnchorType() = AnnotationAnchorTypeEnum.Pipe Then
                 PI = JctIndexFromTag(AnchorObjectTag)
+                If PI > 0 Then
+                    TrueY2Val = CInt(Y2 + JctObj(PI).CenterY)
+                Else
+                    TrueY2Val = CInt(Y2)
+                End If
             ElseIf AnchorType() = AnnotationAnchorTypeEnum.Junction Then
                 PI = PipeIndexFromTag(AnchorObjectTag)
                 If PI > 0 Then
@@ -821,6 +826,11 @@ Friend Class Annotation
             Dim PI, TrueX2Val As Integer
             If AnchorType() = AnnotationAnchorTypeEnum.Pipe Then
                 PI = JctIndexFromTag(AnchorObjectTag)
+                If PI > 0 Then
+                    TrueX2Val = CInt(X2 + JctObj(PI).CenterX)
+                Else
+                    TrueX2Val = CInt(X2)
+                End If
             ElseIf AnchorType() = AnnotationAnchorTypeEnum.Junction Then
                 PI = PipeIndexFromTag(AnchorObjectTag)
                 If PI > 0 Then
@@ -881,6 +891,11 @@ Friend Class Annotation
             If EXE_Mode Then On Error Resume Next
             If AnchorType() = AnnotationAnchorTypeEnum.Pipe Then
                 PI = JctIndexFromTag(AnchorObjectTag)
+                If PI > 0 Then
+                    TrueY1Val = CInt(Y1 + JctObj(PI).CenterY)
+                Else
+                    TrueY1Val = CInt(Y1)
+                End If
             ElseIf AnchorType() = AnnotationAnchorTypeEnum.Junction Then
                 PI = PipeIndexFromTag(AnchorObjectTag)
                 If PI > 0 Then
@@ -908,6 +923,11 @@ Friend Class Annotation
             If EXE_Mode Then On Error Resume Next
             If AnchorType() = AnnotationAnchorTypeEnum.Pipe Then
                 PI = JctIndexFromTag(AnchorObjectTag)
+                If PI > 0 Then
+                    TrueY1Val = LineY1 + JctObj(PI).CenterY
+                Else
+                    TrueY1Val = LineY1
+                End If
             ElseIf AnchorType() = AnnotationAnchorTypeEnum.Junction Then
                 PI = PipeIndexFromTag(AnchorObjectTag)
                 If PI > 0 Then
@@ -1050,6 +1070,10 @@ Friend Class Annotation
             If AnchorType() = AnnotationAnchorTypeEnum.Pipe Then
                 If PI > 0 Then
                     With JctObj(PI)
+                        X1Val = X1 + .CenterX
+                        X2Val = X2 + .CenterX
+                        Y1Val = Y1 + .CenterY
+                        Y2Val = Y2 + .CenterY
                     End With
                 Else
                     X1Val = X1
@@ -1084,7 +1108,7 @@ Friend Class Annotation
                     YAdjustmentMade = -X2Val
                 End If
                 X1 += YAdjustmentMade
-                X2 += YAdjustmentMade
+                X2 = X1 + (X2Val - X1Val)
             End If
             ' The shift is the negation of the smaller of the two coordinates. For example, Y1Val
             ' -10 and Y2Val 40 give a shift of +10.
@@ -1095,7 +1119,7 @@ Friend Class Annotation
                     YAdjustmentMade = -Y2Val
                 End If
                 Y1 += YAdjustmentMade
-                Y2 += YAdjustmentMade
+                Y2 = Y1 + (Y2Val - Y1Val)
                 CheckLocationProblems = -1
             End If
         End If
@@ -1140,6 +1164,8 @@ Friend Class Annotation
                 Else
                     YAdjustmentMade = -X2Val
                 End If
+                LineX1 += YAdjustmentMade
+                LineX2 += YAdjustmentMade
             End If
             If Y1Val < 0 Or Y2Val < 0 Then
                 If Y1Val < Y2Val Then
