@@ -121,9 +121,9 @@ Friend ReadOnly Property GetAnnotationIndex( annot As AFTView_Annotation) As Int
         If mvarAnnotate Is Nothing Then
             Return 0
         End If
-        ' Length - 1 equals the upper bound, so the loop covers slots 1 to mvarNumAnnotations. A
+        ' The loop covers slots 1 to mvarNumAnnotations; later slots may be empty. A
         ' return of 0 means not found, because slot 0 is never used.
-        For Ann As Integer=1 To mvarAnnotate.Length-1
+        For Ann As Integer=1 To mvarNumAnnotations
             If   (annot Is mvarAnnotate(Ann).GoAnnotation) Then
                 Return Ann
             End If
@@ -150,10 +150,10 @@ Friend Sub ClearAllAnnotations()
     ClearImages(0)
 
     For AnnotIndex = 1 To mvarNumAnnotations
-        mvarAnnotate(AnnotIndex) = Nothing
         If TypeOf (mvarAnnotate(AnnotIndex)) Is GraphAnnotation
             CType( mvarAnnotate(AnnotIndex), GraphAnnotation).GraphAnnotationUI.DeleteSubControls()
         End If
+        mvarAnnotate(AnnotIndex) = Nothing
     Next AnnotIndex
     ' The array is not shrunk here; the next CreateNew resizes it to the new count.
     mvarNumAnnotations = 0
@@ -515,10 +515,9 @@ Friend Sub MoveAnnotation( ByRef AnnotationNumber As Integer,  ByRef DeltaX As S
     With mvarAnnotate(AnnotationNumber)
         ' When the line was the part clicked, the box stays put and only the line endpoints shift.
         If .LineClicked = False Then
+            ' Setting X1 and Y1 moves the whole box; X2 and Y2 follow with the width and height.
             .X1 = .X1 + DeltaX
             .Y1 = .Y1 + DeltaY
-            .X2 = .X2 + DeltaX
-            .Y2 = .Y2 + DeltaY
             ' The argument picks which coordinates are checked: 1 for the box just shifted, 2 for
             ' the line.
             Dim test As Integer = (.CheckLocationProblems(1))
@@ -688,8 +687,8 @@ Friend Sub ScaleFlipAnotation( ByRef ActiveFormIndex As Integer,  ByRef Annotati
                     .X1 = TempValue + (2 * (HScaleFactor - TempValue))
                 ElseIf ActionFlag = 2 Then
                     ' ActionFlag 2 shifts by HMovement and ignores the scale factor.
+                    ' Setting X1 moves the whole box; X2 follows with the width.
                     .X1 = .X1 + HMovement
-                    .X2 = .X2 + HMovement
                 End If
             End If
             If ScaleVert = True Then
@@ -703,7 +702,6 @@ Friend Sub ScaleFlipAnotation( ByRef ActiveFormIndex As Integer,  ByRef Annotati
                     .Y1 = TempValue + (2 * (VScaleFactor - TempValue))
                 ElseIf ActionFlag = 2 Then
                     .Y1 = .Y1 + VMovement
-                    .Y2 = .Y2 + VMovement
                 End If
             End If
         End If
@@ -946,6 +944,7 @@ Friend Sub SwitchAndDeleteAnnotation( ByRef AnnotationNumber As Integer, Optiona
             .ImageIndex(1) = 0
         End If
         If .ImageIndex(2) > 0 Then
+            i = 0
             If mvarNumVRAnnotObj > 1 Then
                 If i = 0 Then
                     For i = 1 To mvarNumAnnotations
