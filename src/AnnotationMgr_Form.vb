@@ -349,11 +349,11 @@ Friend Class AnnotationMgr_Form
 
     Private Sub tb_Edit_Click(sender As Object, e As EventArgs) Handles tb_Edit.Click
         Try
-            ' Any exception from editing is swallowed.
+            ' Any exception from editing is shown in a message box.
             If TreeList_Annotations.FocusedNode Is Nothing Then Exit Sub
             EditAnnotation(CType(TreeList_Annotations.FocusedNode.Tag, Integer))
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
     End Sub
     Private Sub TreeList_Annotations_MouseDown(sender As Object, e As MouseEventArgs) Handles TreeList_Annotations.MouseDown
