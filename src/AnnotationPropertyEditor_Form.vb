@@ -65,6 +65,7 @@ Public Class AnnotationPropertyEditor_Form
         rowLine = PropertyGridControl1.GetRowByName("rowShape")
         rowLine.Properties.RowEdit = RepositoryItemImageComboBox1
 
+        RepositoryItemImageComboBox1.Items.Clear()
         RepositoryItemImageComboBox1.AddEnum(GetType(Annotation.AnnotationShapeEnum))
         'If the user creates a new junction while the pipe editor is open, the new 
         'junctions will not appear in the list until the form is closed and reopened
@@ -194,7 +195,9 @@ Public Class AnnotationPropertyEditor_Form
         ' Level 0 rows are category headers, drawn in bold. Other captions are split into words,
         ' for example "LineThickness" becomes "Line Thickness".
         If e.Row.Level = 0 Then
-            e.Graphics.DrawString(e.Caption, New System.Drawing.Font(Font, FontStyle.Bold), Brushes.Black, New Point(e.Bounds.Location.X + 24, e.Bounds.Location.Y + 2))
+            Using boldFont As New System.Drawing.Font(Font, FontStyle.Bold)
+                e.Graphics.DrawString(e.Caption, boldFont, Brushes.Black, New Point(e.Bounds.Location.X + 24, e.Bounds.Location.Y + 2))
+            End Using
         Else
             newBounds.Inflate(-1, -1)
             e.Graphics.FillRectangle(FillBrush, newBounds)
@@ -237,7 +240,7 @@ Public Class AnnotationPropertyEditor_Form
 
     Private Sub RepositoryItemButtonEdit1_ButtonPressed(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles RepositoryItemButtonEdit1.ButtonPressed
         Dim dlgOpen As New OpenFileDialog()
-        dlgOpen.FileName = RowImage.Properties.Value.ToString  ' default file name
+        dlgOpen.FileName = Convert.ToString(RowImage.Properties.Value)  ' default file name
         dlgOpen.Multiselect = False
         dlgOpen.Filter = "Images (*.jpg;*.png)|*.jpg;*.png|Bitmaps (*.bmp)|*.bmp|All files (*.*)|*.*"
         If dlgOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -252,6 +255,7 @@ Public Class AnnotationPropertyEditor_Form
         Dim form_2 As SelectScenario_Form = New SelectScenario_Form
         ' This is a second guard for the hidden scenario row. The code below uses only element 0.
         If CurrentAnnotations.Count > 1 Then
+            form_2.Dispose()
             Exit Sub
         End If
 
@@ -269,10 +273,11 @@ Public Class AnnotationPropertyEditor_Form
                 ScenarioMgr.AddToSelectedScenarios(ScenarioMgr.GetScenarioIndex((CurrentAnnotations(0).ScenarioPathName(i))))
             Next i
         End If
-        form_2.ShowDialog(Me)
+        Dim dlgResult As DialogResult = form_2.ShowDialog(Me)
+        form_2.Dispose()
 
         ' On cancel the annotation's scenarios are left as they were.
-        If form_2.DialogResult = vbCancel Then
+        If dlgResult = vbCancel Then
             ScenarioMgr.ClearSelectedScenarios()
             Exit Sub
         End If
