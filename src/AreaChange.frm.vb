@@ -631,6 +631,7 @@ Partial Friend Class AreaChange_Form
             Message = Message & " custom loss coefficient select the Custom type area change."
             ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing, 0)
             KeyCode = 0
+            eventArgs.SuppressKeyPress = True
         End If
 
     End Sub
