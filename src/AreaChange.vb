@@ -392,7 +392,7 @@ Friend Class AreaChange
             Pipe2Index = PipeIndexFromTag(System.Math.Abs(JctObj(JctIndex).PipeNumber(2)))
             If Pipe1Index > 0 Then UpPipeArea = PipeObj(Pipe1Index).Area(diaSolverReducedOrSolver)
             If Pipe2Index > 0 Then DownPipeArea = PipeObj(Pipe2Index).Area(diaSolverReducedOrSolver)
-            If DownPipeArea = 0 And DownPipeArea = 0 Then
+            If UpPipeArea = 0 And DownPipeArea = 0 Then
                 K = 0
                 Exit Sub
             End If
@@ -584,7 +584,7 @@ Friend Class AreaChange
                 End If
             Else
                 ' When the last entry does not match, end of list is signalled with 0.
-                If I = mvarNumPropDefs Then
+                If I = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
@@ -1117,7 +1117,7 @@ Friend Class AreaChange
         Dim Row As Integer, Noneedit As Boolean, mStringval As String, Header As Boolean
         mStringval = "Unspecified"
         With GEGrid
-            For Row = 0 To GEGrid.Rows - 1
+            For Row = GEGrid.Rows - 1 To 0 Step -1
                 ' The inlet elevation row is relabelled as Elevation, and the outlet elevation row
                 ' is dropped, so that a single elevation is shown.
                 If .Cell(CellPropertySettings.flexcpText, Row, 3) = "Inlet Elevation" Then
