@@ -465,6 +465,7 @@ Err_Handler:
                 FormJctObj.CopyMeFrom(GlobalDeclarations.JctObj(0), 9)
                 FillJctCostInfo(LST_CostsInfo, FormJctObj)
             End If
+            SetJctCostForm.Dispose()
 
         End With
     End Sub
@@ -589,6 +590,7 @@ cleanup:
             ' on the current junction.
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            FindWkspcObjectsForm.Dispose()
             Exit Sub
         End If
 
@@ -622,6 +624,7 @@ cleanup:
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            FindWkspcObjectsForm.Dispose()
             Exit Sub
 
         ElseIf FindWkspcObjectsForm.JumpToJctIndex > 0 Then
@@ -660,10 +663,12 @@ cleanup:
             Close()
         End If
 
+        FindWkspcObjectsForm.Dispose()
         Exit Sub
 
 ErrHand:
         HandleTheError("BTN_Jump_Click")
+        FindWkspcObjectsForm.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
