@@ -310,7 +310,7 @@ PROC_ERR:
 
         Junction_Mod.ValidateInput(TXT_DesignFactorJct, New List(Of Func(Of String)) From {
             Function() Junction_Mod.ValidateNumericInput(TXT_DesignFactorJct),
-            Function() CommonControls.ValidateParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMinimum)
+            Function() CommonControls.ValidateParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMinimum)
         }, TTP_InputInvalid)
 
         ' The base types that make this field required (2 and 3) are the same ones highlighted on
@@ -398,6 +398,7 @@ PROC_ERR:
 
                 'UPSTREAM---------------------------------------------------------
                 TXT_Angle.BackColor = BackColor
+                TXT_Loss.BackColor = BackColor
                 LBL_AreaRatio.BackColor = HighlightColor
                 TXT_BaseArea.BackColor = HighlightColor 'Always disabled
 
