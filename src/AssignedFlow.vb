@@ -514,7 +514,7 @@ ErrorHandler:
 
             ' This junction takes a single pipe (see JctConnectionsOK), so the inlet elevation row
             ' is renamed to a plain elevation and the outlet elevation row is dropped.
-            For J = 0 To .Rows - 1
+            For J = .Rows - 1 To 0 Step -1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, J, 3) = "Inlet Elevation" Then
                     .TextMatrix(J, 3) = "Elevation"
                 ElseIf .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, J, 3) = "Outlet Elevation" Then
@@ -1084,20 +1084,20 @@ ErrorHandler:
                         Select Case EventParameterType(mvarEventParameter(PositionIndex))
                             Case -1
                                 TransientString.Append(vbNewLine).Append(vbTab).Append("Event Location: Pipe ").Append(ToSTR(mvarEventFirstObject(PositionIndex)))
-                                If mvarEventFirstLocation(0) = 1 Then
+                                If mvarEventFirstLocation(PositionIndex) = 1 Then
                                     TransientString.Append(" inlet")
                                 Else
                                     TransientString.Append(" outlet")
                                 End If
                             Case -2
                                 TransientString.Append(vbNewLine).Append(vbTab).Append("Event First Location: Pipe ").Append(ToSTR(mvarEventFirstObject(PositionIndex)))
-                                If mvarEventFirstLocation(0) = 1 Then
+                                If mvarEventFirstLocation(PositionIndex) = 1 Then
                                     TransientString.Append(" inlet")
                                 Else
                                     TransientString.Append(" outlet")
                                 End If
                                 TransientString.Append(vbNewLine).Append(vbTab).Append("Event Second Location: Pipe ").Append(ToSTR(mvarEventSecondObject(PositionIndex)))
-                                If mvarEventSecondLocation(0) = 0 Then
+                                If mvarEventSecondLocation(PositionIndex) = 1 Then
                                     TransientString.Append(" inlet")
                                 Else
                                     TransientString.Append(" outlet")
@@ -1326,7 +1326,7 @@ ErrorHandler:
                             Exit For
                         End If
                     Else
-                        If I = mvarNumPropDefs Then
+                        If I = mvarNumPropDefs And PrevLineNumber >= 0 Then
                             PrevLineNumber = 0
                             DefinedString = ""
                         End If
@@ -1548,6 +1548,8 @@ ErrorHandler:
                         End If
                     End If
                 End If
+            Case 108
+                ClipSB.Append(vbTab & JctCostDBDesc)
         End Select
 
 
@@ -2714,6 +2716,7 @@ ErrorHandler:
                         If TransientEventMod.TransientEventSimpleList(J).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             JctPropertiesOK = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
@@ -2733,6 +2736,7 @@ ErrorHandler:
                         If TransientEventMod.TransientEventSimpleList(J).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             JctPropertiesOK = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
