@@ -319,6 +319,7 @@ Partial Friend Class AssignedFlow_Form
                 End If
             End If
         End If
+        JumpForm.Dispose()
     End Sub
     Private Sub SetFormObj()
 
