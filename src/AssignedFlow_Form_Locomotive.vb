@@ -255,8 +255,8 @@ Partial Friend Class AssignedFlow_Form
         X = TAB_Transient
         Dim RDSQuick As RawDataSet
         Dim GotTransient As Boolean
-        ' Only the first grid is checked, and only while no transient is applied. A throwaway data
-        ' set is used so the junction's stored data is not touched.
+        ' Only the first grid is checked, and only while the None special condition is chosen. A
+        ' throwaway data set is used so the junction's stored data is not touched.
         If OPT_ApplyTransient_None.Checked Then
             RDSQuick = New RawDataSet
             With RDSQuick
@@ -271,7 +271,7 @@ Partial Friend Class AssignedFlow_Form
 
         X.Text = TAB_Transient.Text.Trim       'this keep getting reset by above reference
         ' The tab icon is set only when flow or temperature varies across the rows. Otherwise it
-        ' is cleared, including whenever a transient is applied.
+        ' is cleared, including whenever another special condition is chosen.
         If GotTransient Then
             X.ImageIndex = 1
         Else
@@ -300,6 +300,7 @@ Partial Friend Class AssignedFlow_Form
         frm.SetupForm(objtypesEnum.objtypeJct, 0)
 
         result = frm.ShowDialog(Me)
+        frm.Dispose()
 
         If result = Windows.Forms.DialogResult.OK Then
             ' CostApplicationMgr_Form will set cost data in JctObj that has the 
