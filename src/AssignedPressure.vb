@@ -432,7 +432,7 @@ Friend Class AssignedPressure
             ' Rows added earlier by the common junction code are relabelled here: the inlet
             ' elevation row becomes the only elevation row and the outlet elevation row is
             ' removed.
-            For ctrlIndex As Integer = 0 To .Rows - 1
+            For ctrlIndex As Integer = .Rows - 1 To 0 Step -1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, ctrlIndex, 3) = "Inlet Elevation" Then
                     .TextMatrix(ctrlIndex, 3) = "Elevation"
                 ElseIf .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, ctrlIndex, 3) = "Outlet Elevation" Then
@@ -728,7 +728,7 @@ Friend Class AssignedPressure
                                 tempString.Append(vbCrLf & vbTab & "Event First Location: Pipe " & ToSTR(mvarEventFirstObject(jj)))
                                 If mvarEventFirstLocation(jj) = 1 Then tempString.Append(" inlet") Else tempString.Append(" outlet")
                                 tempString.Append(vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(jj)))
-                                If mvarEventSecondLocation(jj) = 0 Then tempString.Append(" inlet") Else tempString.Append(" outlet")
+                                If mvarEventSecondLocation(jj) = 1 Then tempString.Append(" inlet") Else tempString.Append(" outlet")
                             Case 1, 2, 3
                                 tempString.Append(vbCrLf & vbTab & "Event Location: Junction " & ToSTR(mvarEventFirstObject(jj)))
                         End Select
@@ -1534,8 +1534,8 @@ Friend Class AssignedPressure
 
         TortusIndex = 0
         For ArrayIndex = StartLine To mvarNumPropDefs
-            ' A miss on the last entry also ends the walk with PrevLineNumber 0 and an empty
-            ' string.
+            ' Outside counting mode, a miss on the last entry also ends the walk with
+            ' PrevLineNumber 0 and an empty string.
             If mvarPropDefStatus(ArrayIndex) = ReturnStatus Or ReturnStatus = 2 Then
                 If PrevLineNumber < 0 Then
                     TortusIndex = TortusIndex + 1
@@ -1554,7 +1554,7 @@ Friend Class AssignedPressure
                 End If
 
             Else
-                If ArrayIndex = mvarNumPropDefs Then
+                If ArrayIndex = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
@@ -3441,6 +3441,7 @@ Friend Class AssignedPressure
                         If TransientEventSimpleList(mce).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             JctPropertiesError = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
@@ -3461,6 +3462,7 @@ Friend Class AssignedPressure
                         If TransientEventSimpleList(mce).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             JctPropertiesError = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
