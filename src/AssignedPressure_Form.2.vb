@@ -397,13 +397,12 @@ Partial Class AssignedPressure_Form
     End Property
 
     ''' <summary>
-    ''' Each read creates a new RadioButton that is not placed on the form, so its Checked state is
-    ''' neither shown nor kept between reads. The form's OPT_ApplyTransient_NoReflections control is
+    ''' This returns the form's OPT_ApplyTransient_NoReflections control, the same one that is
     ''' reached through cOPT_ApplyTransientInfinitePipe.
     ''' </summary>
     Public ReadOnly Property cOPT_ApplyTransient_NoReflections() As System.Windows.Forms.RadioButton Implements iCommonJunctionTransientform.cOPT_ApplyTransient_NoReflections
         Get
-            Return New RadioButton
+            Return OPT_ApplyTransient_NoReflections
         End Get
     End Property
 
