@@ -103,14 +103,18 @@ Partial Friend Class AssignedPressure_Form
         r = New Rectangle(my_x, myy, myimagesize.Width, myimagesize.Height)
 
         If Not IsNumeric(CellString_Renamed) Then 'colored x
+            e.DrawCell()
             e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, r)
+            e.Handled = True
         Else
             ' Only columns 2 and 3 must be non-negative; later columns need only be numeric. The
             ' same rule is repeated in CheckGRD_PipeData, EnterCell and ValidateEdit, so change
             ' all four together.
             If CommonNumbers.CSingle(CellString_Renamed) < 0 And (e.Col = 2 Or e.Col = 3) Then
                 'Messed up result
+                e.DrawCell()
                 e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, r)
+                e.Handled = True
             Else
                 'nothing special
             End If
