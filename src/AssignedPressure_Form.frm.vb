@@ -354,6 +354,7 @@ Partial Friend Class AssignedPressure_Form
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        DLG.Dispose()
 
     End Sub
 
@@ -498,6 +499,7 @@ Partial Friend Class AssignedPressure_Form
                     With FormJctObj.JPresKnown(Index)
                         .XUnits = GRD_TransientData_SecondTransient.get_TextMatrix(0, 1)
                         .YUnits(1) = GRD_TransientData_SecondTransient.get_TextMatrix(0, 2)
+                        .YUnits(2) = GRD_TransientData_SecondTransient.get_TextMatrix(0, 3)
                         DisplayQuickGraphData(Me, FormJctObj.JPresKnown(Index), "", "", "Junction J" & ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1.0F, -1.0F, 100000.0F, -1.0F, -1.0F, True)
                     End With
                 End If
