@@ -23,8 +23,8 @@ Public Class BackgroundImageSettings
             MaxWidth = MaxSize
             MaxHeight = MaxWidth / ratio
         Else
-            MaxWidth = MaxSize
-            MaxHeight = MaxWidth / ratio
+            MaxHeight = MaxSize
+            MaxWidth = MaxHeight * ratio
         End If
         Loading = False
     End Sub
