@@ -605,7 +605,7 @@ Friend Class Bend
         With GEGrid
             ' A bend shows a single elevation. The inlet row from the common rows is renamed and
             ' the outlet row is removed.
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 If .Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
                     .TextMatrix(i, 3) = "Elevation"
                 ElseIf .Cell(CellPropertySettings.flexcpText, i, 3) = "Outlet Elevation" Then
@@ -1237,7 +1237,7 @@ Friend Class Bend
                             Exit For
                         End If
                     Else
-                        If i = mvarNumPropDefs Then
+                        If i = mvarNumPropDefs And PrevLineNumber >= 0 Then
                             PrevLineNumber = 0
                             DefinedString = ""
                         End If
@@ -2425,7 +2425,7 @@ Friend Class Bend
 
         'declare local variables
         Dim ConstraintList As String = "Unspecified"
-        Dim MaxDim As Integer = 10
+        Dim MaxDim As Integer = 11
         Dim ReturnedLineNumber As Integer
         Dim KSi0, KSi1, KSi2 As String
 
