@@ -563,11 +563,11 @@ Partial Class Bend_Form
 	Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles LST_Constraints.SelectedIndexChanged
 		If OPT_IncludeCost_DoNotInclude.Checked Then
 			' The first two arguments differ for each cost option.
-			CheckOptimizationOnTab(TAB_Sizing, -1, 0, LST_Constraints.SelectedItems.Count)
+			CheckOptimizationOnTab(TAB_Sizing, -1, 0, LST_Constraints.CheckedItems.Count)
 		ElseIf OPT_IncludeCost_CostReportOnly.Checked Then
-			CheckOptimizationOnTab(TAB_Sizing, 0, 1, LST_Constraints.SelectedItems.Count)
+			CheckOptimizationOnTab(TAB_Sizing, 0, 1, LST_Constraints.CheckedItems.Count)
 		ElseIf OPT_IncludeCost_All.Checked Then
-			CheckOptimizationOnTab(TAB_Sizing, 1, 2, LST_Constraints.SelectedItems.Count)
+			CheckOptimizationOnTab(TAB_Sizing, 1, 2, LST_Constraints.CheckedItems.Count)
 		End If
 	End Sub
 
