@@ -475,6 +475,7 @@ Partial Friend Class Bend_Form
         If Not String.IsNullOrEmpty(Text) Then
             ShowMessage(Text, 0, 48, Me, -1, MessageBoxDefaultButton.Button1, Nothing, 0)
             KeyCode = 0
+            e.SuppressKeyPress = True
         End If
 
     End Sub
@@ -509,6 +510,7 @@ Partial Friend Class Bend_Form
         If Not String.IsNullOrEmpty(Text) Then
             ShowMessage(Text, 0, 48, Me, -1, MessageBoxDefaultButton.Button1, Nothing, 0)
             KeyCode = 0
+            e.SuppressKeyPress = True
         End If
 
     End Sub
