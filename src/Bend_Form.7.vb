@@ -313,6 +313,7 @@ Partial Friend Class Bend_Form
             Next
         End If
         CheckDesignAlertsOnTab()
+        newForm.Dispose()
     End Sub
     Private Sub mPaste_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mPaste.Click
     End Sub
@@ -362,7 +363,7 @@ Partial Friend Class Bend_Form
         ValidateInput(TXT_Loss, _
               New List(Of Func(Of String)) From {Function() If(OPT_Type_User.Checked, ValidateRequiredInput(TXT_Loss), Nothing), _
                Function() ValidateNumericInput(TXT_Loss), _
-               Function() If(TXT_Loss.Text = "func(Re)", ValidateParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMinimum), Nothing)}, _
+               Function() If(TXT_Loss.Text <> "func(Re)", ValidateParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMinimum), Nothing)}, _
               TTP_InputInvalid)
 
         ValidateInput(TXT_InitialPressure, _
