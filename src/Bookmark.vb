@@ -158,6 +158,7 @@ Friend Class Bookmark
         If EXE_Mode Then On Error Resume Next
 
         SavePanZoomFlag = False
+        If mvarCurrentBookmarkIndex > mvarNumBookmarks Then mvarCurrentBookmarkIndex = 0
         StartIndex = mvarCurrentBookmarkIndex
         FirstBookmarkObj = False
         ' The loop always runs at least once because FirstBookmarkObj starts False. It ends when
@@ -175,11 +176,11 @@ Friend Class Bookmark
             End If
 
             If BookmarkIndexDummy = 0 Then Exit Sub 'We found a bad bookmark - exit the sub
-            ' When no bookmark had been visited yet, the current index was 0. The first index
-            ' reached becomes the stopping point instead, otherwise the loop would never come back
-            ' to 0 and would not end.
+            ' When no bookmark had been visited yet, the current index was 0. The last index of
+            ' the pass in this direction becomes the stopping point instead, otherwise the loop
+            ' would never come back to 0 and would not end.
             If StartIndex = 0 Then
-                StartIndex = mvarCurrentBookmarkIndex
+                StartIndex = If(Direction > 0, mvarNumBookmarks, 1)
             End If
             FirstBookmarkObj = True
             'The test object is a junction - get its jcnindex so we can zoom/pan to it
