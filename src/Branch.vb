@@ -765,7 +765,7 @@ Friend Class Branch
         With GEGrid
             ' Grid rows already labelled "Inlet Elevation" are renamed "Elevation", and "Outlet
             ' Elevation" rows are removed, leaving one elevation row.
-            For iCol = 0 To .Rows - 1
+            For iCol = .Rows - 1 To 0 Step -1
                 If .Cell(CellPropertySettings.flexcpText, iCol, 3) = "Inlet Elevation" Then
                     .TextMatrix(iCol, 3) = "Elevation"
                 ElseIf .Cell(CellPropertySettings.flexcpText, iCol, 3) = "Outlet Elevation" Then
@@ -1023,8 +1023,8 @@ Friend Class Branch
             Dim SteadyFlow As Single = BoundaryFlow
             Dim SteadyFlowUnits As String = BoundaryFlowUnits
             Dim FlowLabel As String = "flow"
-            Dim SteadyXFR As Single = -1.0!
-            Dim SteadyXFRUnits As String = "" ' This will be unused
+            Dim SteadyXFR As Single = BoundaryTemperature
+            Dim SteadyXFRUnits As String = BoundaryTemperatureUnits
             Dim XFRLabel As String = "temperature"
 
             Dim XFR1Units As String = TransientData(0).YUnits(1)
@@ -1276,20 +1276,20 @@ Friend Class Branch
                             Select Case EventParameterType(Me.mvarEventParameter(iVol))
                                 Case -1 'pipes
                                     sbTransient.Append(vbNewLine).Append(vbTab).Append("Event Location: Pipe ").Append(ToSTR(Me.mvarEventFirstObject(iVol)))
-                                    If Me.mvarEventFirstLocation(0) = 1 Then
+                                    If Me.mvarEventFirstLocation(iVol) = 1 Then
                                         sbTransient.Append(" inlet")
                                     Else
                                         sbTransient.Append(" outlet")
                                     End If
                                 Case -2 'paired Pipes
                                     sbTransient.Append(vbNewLine).Append(vbTab).Append("Event First Location: Pipe ").Append(ToSTR(Me.mvarEventFirstObject(iVol)))
-                                    If Me.mvarEventFirstLocation(0) = 1 Then
+                                    If Me.mvarEventFirstLocation(iVol) = 1 Then
                                         sbTransient.Append(" inlet")
                                     Else
                                         sbTransient.Append(" outlet")
                                     End If
                                     sbTransient.Append(vbNewLine).Append(vbTab).Append("Event Second Location: Pipe ").Append(ToSTR(Me.mvarEventSecondObject(iVol)))
-                                    If Me.mvarEventSecondLocation(0) = 0 Then
+                                    If Me.mvarEventSecondLocation(iVol) = 1 Then
                                         sbTransient.Append(" inlet")
                                     Else
                                         sbTransient.Append(" outlet")
@@ -1535,7 +1535,7 @@ Friend Class Branch
                             Exit For
                         End If
                     Else
-                        If LineCtr = mvarNumPropDefs Then
+                        If LineCtr = mvarNumPropDefs And Not PrevLineNumber < 0 Then
                             ' No more to report.
                             PrevLineNumber = 0
                             DefinedString = ""
@@ -1909,6 +1909,9 @@ Friend Class Branch
                 Else
                     ClipSB.Append(vbTab & "None")
                 End If
+
+            Case 108    'Cost Library
+                ClipSB.Append(vbTab & Me.JctCostDBDesc)
 
         End Select
 
