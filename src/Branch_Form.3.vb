@@ -454,6 +454,7 @@ Partial Friend Class Branch_Form
 		ChargeForm = New CostApplicationMgr_Form
 		ChargeForm.SetupForm(objtypesEnum.objtypeJct, 0)
 		TempResult = ChargeForm.ShowDialog((Me))
+		ChargeForm.Dispose()
 
 		If TempResult = System.Windows.Forms.DialogResult.OK Then
 			Me.FormJctObj.CopyMeFrom(JctObj(0), 9)
