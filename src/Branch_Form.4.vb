@@ -77,6 +77,7 @@ Partial Friend Class Branch_Form
                 Me.Close()
             End If
         End If
+        f.Dispose()
     End Sub
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
         ChangeJctIcon(IMG_Icon, FormJctObj)
@@ -233,7 +234,7 @@ Partial Friend Class Branch_Form
         Else
             Call CheckParameterMagnitude(TXT_BoundaryTemperature, "Boundary Enthalpy", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Problem, False, True, "")
         End If
-        Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Problem, False, True, "")
+        Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Problem, False, True, "")
         Call CheckGRD_PipeData(Problem)
         Call CheckGRDS_Transient(Problem)
         If Not CloseFormFlag Then Problem = True
