@@ -168,6 +168,7 @@ Partial Friend Class Branch_Form
 
         lDAForm.HideObjectList = True
         lDAForm.ShowDialog(Me)
+        lDAForm.Dispose()
 
         ' The list is rebuilt after the manager closes. The junction's stored alerts are then
         ' checked again by item data, and any not found (-1) are skipped. Each SetItemChecked
@@ -487,7 +488,7 @@ Partial Friend Class Branch_Form
         ' Any non-numeric text in columns 2 to 4 is flagged. A negative number is flagged only in
         ' columns 2 and 3. These rules match the tooltip checks in GRD_PipeData_EnterCell and must
         ' change together.
-        If (e.Col = 2 Or e.Col = 3 Or e.Col = 4) Then
+        If e.Row > 0 And (e.Col = 2 Or e.Col = 3 Or e.Col = 4) Then
             If IsNumeric(Value) Then
                 If CSingle(Value) < 0 And (e.Col = 2 Or e.Col = 3) Then
                     Icon = My.Resources.aft16_AnalysisSetup_Undefined
@@ -500,7 +501,9 @@ Partial Friend Class Branch_Form
                     iconY = e.Bounds.Top + (e.Bounds.Height - IconSize.Height) / 2
                     iconBounds = New Rectangle(iconX, iconY, IconSize.Width, IconSize.Height)
 
+                    e.DrawCell()
                     e.Graphics.DrawImage(Icon, iconBounds)
+                    e.Handled = True
 
                 End If
             Else
@@ -509,7 +512,9 @@ Partial Friend Class Branch_Form
                 iconX = e.Bounds.Right - IconSize.Width - 5
                 iconY = e.Bounds.Top + (e.Bounds.Height - IconSize.Height) / 2
                 iconBounds = New Rectangle(iconX, iconY, IconSize.Width, IconSize.Height)
+                e.DrawCell()
                 e.Graphics.DrawImage(Icon, iconBounds)
+                e.Handled = True
             End If
 
         End If
