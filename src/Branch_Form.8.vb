@@ -50,6 +50,8 @@ Partial Class Branch_Form
 #End Region
 #Region " Drawing & tooltiping overrides "
     Private Sub GRD_Transient_DrawCell(sender As C1FlexGrid, e As OwnerDrawCellEventArgs) Handles GRD_TransientData_FirstTransient.OwnerDrawCell, GRD_TransientData_SecondTransient.OwnerDrawCell
+        ' Row 0 is the header row and gets no icon.
+        If e.Row < 1 Then Exit Sub
         Dim MyText = CStr(sender.GetData(e.Row, e.Col))
         If String.IsNullOrEmpty(MyText) Then Exit Sub
         If Not IsNumeric(MyText) Then
@@ -59,7 +61,9 @@ Partial Class Branch_Form
             Dim iconX As Integer = e.Bounds.Left - iconSize.Width + 10
             Dim iconY As Integer = CInt(e.Bounds.Top + (e.Bounds.Height - iconSize.Height) / 2)
             Dim iconRect = New Rectangle(iconX, iconY, iconSize.Width, iconSize.Height)
+            e.DrawCell()
             e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconRect)
+            e.Handled = True
         End If
     End Sub
 
