@@ -790,6 +790,7 @@ Friend Class CAddLossMgr
                                 Call AddLossMgr.DeleteAddLossItem(lLocalIndex)
                                 EndChar = datapos
                                 newIndex = ParseDatabaseLineAndAdd(DataLine, EndChar)
+                                lLocalIndex = newIndex
                                 mvarUsedLossIndex(mvarNumUsedLosses) = newIndex
                                 Call AddCustomAddLoss(DBSource, newIndex, CustomInfo, -1)
                                 mvarLossObj(lLocalIndex).OrigFromModelFile = False
@@ -799,6 +800,7 @@ Friend Class CAddLossMgr
                     End If
 
                 End With
+                MessageForm.Dispose()
                 MessageForm = Nothing
 
             Else
