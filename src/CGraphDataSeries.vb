@@ -116,7 +116,7 @@ Class CGraphDataSeries
     End Sub
 
     Public Function GetPointArray() As Double(,)
-        Dim d(Points.Count, 1) As Double
+        Dim d(Points.Count - 1, 1) As Double
 
         For i As Integer = 0 To Points.Count - 1
             ' Points(i) looks up by key, so keys must run from 0 to Count-1 without gaps.
