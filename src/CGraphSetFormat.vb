@@ -829,7 +829,7 @@ Friend Class CGraphSetFormat
                     'set text and text color for Y2 axis
                     Dim NewText3 As String = gr.GraphTitleGetUnits(AxisY2TitleText)
                     If NewText3 = "" Then
-                        'do nothing--NewText3 is empty
+                        NewText3 = AxisY2TitleText
                     Else
                         NewText3 = AxisY2TitleText.Replace(gr.GraphTitleGetUnits(AxisY2TitleText), "").Trim
                         NewText3 = NewText3 & " " & gr.GraphAxisY2.Tag.ToString 'this tag is the legenda of negatives, if any are present
@@ -1099,8 +1099,10 @@ Friend Class CGraphSetFormat
             End If
 
             'set legend items showing scenario path with +/- or checkboxes
-            gr.chkShowScenarioPath.Checked = LegendShowFullScenarioPath
-            gr.chkHiLiteScenarioPath.Checked = LegendHiLiteScenarioPath
+            If DoTitles = True Then
+                gr.chkShowScenarioPath.Checked = LegendShowFullScenarioPath
+                gr.chkHiLiteScenarioPath.Checked = LegendHiLiteScenarioPath
+            End If
 
             'cope with the case where axis parameters have been set only for one axis but not both axis
             If gr.SameYParameterCheck = True Then
@@ -1255,8 +1257,8 @@ Friend Class CGraphSetFormat
         st.Append(Convert.ToChar(20)) 'separator to plots
         For Each pl As Plot In Plots
             Try
-                st.Append(pl.Tag.Replace(";", Convert.ToChar(21)) & ":")
-                st.Append(pl.Text.ToString.Replace(";", Convert.ToChar(21)) & ":")
+                st.Append(pl.Tag.Replace(";", Convert.ToChar(21)).Replace(":", Convert.ToChar(23)) & ":")
+                st.Append(pl.Text.ToString.Replace(";", Convert.ToChar(21)).Replace(":", Convert.ToChar(23)) & ":")
                 st.Append(ColorTranslator.ToOle(pl.LineColor) & ":")
                 st.Append(ColorTranslator.ToOle(pl.MarkerColor) & ":")
                 st.Append(pl.MarkerStyle & ":")
@@ -1510,11 +1512,11 @@ Friend Class CGraphSetFormat
             'form a plot property object from a colon delimited string
             Dim s0() As String = st.Split(":"c)
             Try
-                If s0.Length >= 1 Then Tag = s0(0).Replace(Convert.ToChar(20), ":")
+                If s0.Length >= 1 Then Tag = s0(0).Replace(Convert.ToChar(21), ";").Replace(Convert.ToChar(23), ":")
             Catch
             End Try
             Try
-                If s0.Length >= 2 Then Text = s0(1).Replace(Convert.ToChar(20), ":")
+                If s0.Length >= 2 Then Text = s0(1).Replace(Convert.ToChar(21), ";").Replace(Convert.ToChar(23), ":")
             Catch
             End Try
             Try
