@@ -959,9 +959,9 @@ Friend Class CaesarNeutralFile
                     For Temp = 1 To 24
                         ' IsNumeric guards each table entry, so a non-numeric token leaves
                         ' that slot at 0 and does not fail the flange. The index must still
-                        ' exist, so a record shorter than 63 tokens throws. Token 15 is not
-                        ' read.
-                        If IsNumeric(CntrlSec(15 + Temp)) Then .Temperatures(Temp) = Double.Parse(CntrlSec(15 + Temp), CultureInfoObj)
+                        ' exist, so a record shorter than 63 tokens throws. Temperatures come
+                        ' from tokens 15 to 38.
+                        If IsNumeric(CntrlSec(14 + Temp)) Then .Temperatures(Temp) = Double.Parse(CntrlSec(14 + Temp), CultureInfoObj)
                         If IsNumeric(CntrlSec(38 + Temp)) Then .Pressures(Temp) = Double.Parse(CntrlSec(38 + Temp), CultureInfoObj)
                     Next
 
@@ -1893,7 +1893,7 @@ Friend Class CaesarNeutralFile
             sb.AppendLine("TemperatureConversion = " & TemperatureConversion)
             sb.AppendLine("TemperatureOffset = " & TemperatureOffset)
             sb.AppendLine("PressureConversion = " & PressureConversion)
-            sb.AppendLine("ForceConversion = " & ForceConversion)
+            sb.AppendLine("LengthConversion = " & LengthConversion)
             sb.AppendLine("YoungModulusConversion = " & YoungModulusConversion)
             sb.AppendLine("PipeDensityConversion = " & PipeDensityConversion)
             sb.AppendLine("InsulationDensityConversion = " & InsulationDensityConversion)
