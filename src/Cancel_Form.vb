@@ -58,6 +58,7 @@ Friend Class Cancel_Form
             ' The caller's CurrentOption is overwritten with the choice made.
             CurrentOption = .OptChosen
         End With
+        G.Dispose()
     End Sub
 
     ''' <summary>
