@@ -537,13 +537,16 @@ Friend Class ChangeUnits_Form
             NextScenario = ComponentData.TransientControl.TotalTimeSteps \ ComponentData.TransientControl.Frequency + 1
         ' Any other summary grid has no parameter set here, so nothing is changed.
         Case Else
+            If HaveMSFiles Then CloseMSOutputFiles()
             Exit Sub
         End Select
 
         ' OldUnits was read before the overwrite above, so these checks still see the previous
         ' setting.
-        If EmptyString(OldUnits) Then Exit Sub
-        If OldUnits = NewUnits Then Exit Sub
+        If EmptyString(OldUnits) OrElse OldUnits = NewUnits Then
+            If HaveMSFiles Then CloseMSOutputFiles()
+            Exit Sub
+        End If
 
         Dim rowind As Integer
         ' Steady summaries set the start and end to the same step with increment 1, so this loop
@@ -727,15 +730,17 @@ Friend Class ChangeUnits_Form
             End If
         End If
 
-        With LocalOutputObj
-            LBL_Grid.Text = .HeaderText(OutputUnits)
-            LBL_Description.Text = .Description
-            ' A UnitType of -1 means the parameter has no units, so the list is left empty after
-            ' the header and description are shown.
-            If .UnitType = -1 Then Exit Sub
-            LoadUnitsInList(LST_Units, .UnitType, True)
-            success = Change_ListBox_ListIndex(LST_Units, OutputUnits, False, False, False)
-        End With 'LocalOutputObj
+        If LocalOutputObj IsNot Nothing Then
+            With LocalOutputObj
+                LBL_Grid.Text = .HeaderText(OutputUnits)
+                LBL_Description.Text = .Description
+                ' A UnitType of -1 means the parameter has no units, so the list is left empty after
+                ' the header and description are shown.
+                If .UnitType = -1 Then Exit Sub
+                LoadUnitsInList(LST_Units, .UnitType, True)
+                success = Change_ListBox_ListIndex(LST_Units, OutputUnits, False, False, False)
+            End With 'LocalOutputObj
+        End If
 
         If mvarFormUsage = formusageEnum.formUsageSizingCostDB Then 'Setup for sizing and costing page
             Call SetupFormForSizingCDBUsage()
@@ -1315,13 +1320,13 @@ Friend Class ChangeUnits_Form
                 Else
                     Select Case ComponentData.PipeOptOutputParams(OutputParameter).UnitType
                         Case UnitTypeEnum.PressureUnitType, UnitTypeEnum.PressureHeadUnitType, UnitTypeEnum.PressureHeadLowUnitType
-                            jval = CSingle(.Text, False, False)
+                            jval = CSingle(CommonStrings.StripThousandSep(.Text), False, False)
                             Values(i) = ConvertPressure(jval, OldU, NewUnits, -1)
                         Case UnitTypeEnum.TemperatureUnitType
-                            jval = CSingle(.Text, False, False)
+                            jval = CSingle(CommonStrings.StripThousandSep(.Text), False, False)
                             Values(i) = ConvertTemperature(jval, OldU, NewUnits)
                         Case Else
-                            Values(i) = conv * CSingle(.Text, False, False)
+                            Values(i) = conv * CSingle(CommonStrings.StripThousandSep(.Text), False, False)
                     End Select
                 End If
             Next i
@@ -1460,13 +1465,13 @@ Friend Class ChangeUnits_Form
                 Else
                     Select Case ComponentData.PipeHTOutputParams(OutputParameter).UnitType
                         Case UnitTypeEnum.PressureUnitType, UnitTypeEnum.PressureHeadUnitType, UnitTypeEnum.PressureHeadLowUnitType
-                            jval = CSingle(.Text, False, False)
+                            jval = CSingle(CommonStrings.StripThousandSep(.Text), False, False)
                             Values(i) = ConvertPressure(jval, OldU, NewUnits, -1)
                         Case UnitTypeEnum.TemperatureUnitType
-                            jval = CSingle(.Text, False, False)
+                            jval = CSingle(CommonStrings.StripThousandSep(.Text), False, False)
                             Values(i) = ConvertTemperature(jval, OldU, NewUnits)
                         Case Else
-                            Values(i) = conv * CSingle(.Text, False, False)
+                            Values(i) = conv * CSingle(CommonStrings.StripThousandSep(.Text), False, False)
                     End Select
                 End If
             Next i
