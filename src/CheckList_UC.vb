@@ -84,6 +84,8 @@ Friend Class CheckList_UC
             IMG_Check_CostSettings.Top = ControlPos(i)
             LBL_Check_CostSettings.Top = LabelPos(i)
             BTN_Open_CostSettings.Top = ButtonPos(i)
+            LBL_Check_CostSettings.Visible = True
+            BTN_Open_CostSettings.Visible = True
             ' When cost calculation is off, the row stays in place but greyed out. ShowCheckMarks
             ' later hides the disabled mark, so only the label and button show the state.
             If FORMMDI.costcalcMode = costcalcmodeEnum.costcalcDoNotCalc Then
