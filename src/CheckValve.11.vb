@@ -381,6 +381,7 @@ Partial Friend Class CheckValve
                 ' The last piece after the final Chr(13) is skipped, so an entry without a
                 ' trailing carriage return is dropped.
                 For i As Integer = 0 To (temp_str_array.Count - 2)
+                    Dim entryText As String = temp_str_array(i).Substring(2)
                     mvarNumPropDefs += 1
                     ' The arrays are used from index 1, so index 0 stays unused. The count is
                     ' raised before the resize, so the new index always exists.
@@ -388,13 +389,15 @@ Partial Friend Class CheckValve
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
                     ' The first two characters of each entry are dropped. An entry shorter than
                     ' two characters throws, which ends the loop.
-                    mvarPropDefString(mvarNumPropDefs) = temp_str_array(i).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = entryText
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
 
             Return bResult
         Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine(ex.ToString())
+            Return False
         End Try
     End Function
 
