@@ -466,12 +466,13 @@ Partial Friend Class CheckValve
                     End Select
                     'append set Decel Window Size
                     If DecelWindowSize > 0 Then
-                        ' Only a positive window size adds a cell. At zero or below nothing is
-                        ' appended, so the data-source text that follows sits one cell earlier
-                        ' than it does when a size is set.
+                        ' Only a positive window size shows its value. At zero or below an empty
+                        ' cell is appended, so the data-source text that follows stays in the
+                        ' same column as when a size is set.
                         ClipSB.Append(vbTab & DecelWindowSize & " seconds")
                     Else
                         'Leave the entry blank so the user knows the value must be changed
+                        ClipSB.Append(vbTab)
                     End If
                     Select Case PerformanceDataType
                         Case checkvalvePerformanceDataType.NonDimensional
@@ -504,7 +505,7 @@ Partial Friend Class CheckValve
                 '
                 If ValveInertiaModel = checkvalveInertiaType.SwingCheck Then
                     ' Every block in this case writes only for the swing check model. For any
-                    ' other model, the final Else adds 18 empty cells in one append.
+                    ' other model, the final Else adds 25 empty cells in one append.
                     If UnitsExist(LengthToCGUserUnits) Then
                         ClipSB.Append(vbTab & LengthToCGUser & vbTab & GetCustomDisplayUnit(0, LengthToCGUserUnits).Trim)
                     Else
@@ -602,13 +603,13 @@ Partial Friend Class CheckValve
                 '
                 If ValveInertiaModel = checkvalveInertiaType.SwingCheck Then
                     ' The limits are inclusive, so -180 and 180 are shown. An in-range angle and
-                    ' its unit share one cell, while an out-of-range value such as the -999
-                    ' default gives two empty cells.
+                    ' its unit share one cell, as does an out-of-range value such as the -999
+                    ' default, which gives one empty cell.
                     If (LeverAngle >= -180# And LeverAngle <= 180#) Then
                         ClipSB.Append(vbTab & CStr(LeverAngle) & GetCustomDisplayUnit(37, "deg"))
                     Else
                         'Default out of range include =-999
-                        ClipSB.Append(vbTab & vbTab)
+                        ClipSB.Append(vbTab)
                     End If
                 End If
                 '
@@ -645,15 +646,15 @@ Partial Friend Class CheckValve
                         ' angle further down.
                         ClipSB.Append(vbTab & CStr(ThetaMin) & "deg")
                     Else
-                        ClipSB.Append(vbTab & vbTab)
+                        ClipSB.Append(vbTab)
                     End If
                     '
                     'Maximum Angle
                     '-------------
                     '
                     If ThetaMax >= 0 Then
-                        ' ThetaMax uses the same rule that a negative value means unset, but it
-                        ' leaves a single empty cell.
+                        ' ThetaMax uses the same rule that a negative value means unset, and it
+                        ' also leaves a single empty cell.
                         ClipSB.Append(vbTab & CStr(ThetaMax) & "deg")
                     Else
                         ClipSB.Append(vbTab)
@@ -681,7 +682,7 @@ Partial Friend Class CheckValve
                         ClipSB.Append(vbTab)
                     End If
                 Else
-                    ClipSB.Append(vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab)
+                    ClipSB.Append(vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab)
                 End If
                 '
             Case 140
@@ -706,7 +707,7 @@ Partial Friend Class CheckValve
                 '---------
                 'This is a common entry but specific units
                 If ValveInertiaModel = checkvalveInertiaType.TranslatingDisk Then
-                    If UnitsExist(CStr(DiskAreaUser_Trans)) Then
+                    If UnitsExist(DiskAreaUserUnits_Trans) Then
                         ClipSB.Append(vbTab & CStr(DiskAreaUser_Trans) & vbTab & GetCustomDisplayUnit(1, DiskAreaUserUnits_Trans).Trim)
                     Else
                         ClipSB.Append(vbTab & vbTab)
@@ -717,7 +718,7 @@ Partial Friend Class CheckValve
                 '-----------
                 'This is a common entry but specific units
                 If ValveInertiaModel = checkvalveInertiaType.TranslatingDisk Then
-                    If UnitsExist(CStr(DiskWeightUser_Trans)) Then
+                    If UnitsExist(DiskWeightUserUnits_Trans) Then
                         ClipSB.Append(vbTab & CStr(DiskWeightUser_Trans) & vbTab & GetCustomDisplayUnit(36, DiskWeightUserUnits_Trans).Trim)
                     Else
                         ClipSB.Append(vbTab & vbTab)
@@ -747,7 +748,7 @@ Partial Friend Class CheckValve
                 '---------------
                 'This is a common entry but specific units
                 If ValveInertiaModel = checkvalveInertiaType.TranslatingDisk Then
-                    If UnitsExist(CStr(SpringConstantUser_Trans)) Then
+                    If UnitsExist(SpringConstantUserUnits_Trans) Then
                         ClipSB.Append(vbTab & CStr(SpringConstantUser_Trans) & vbTab & GetCustomDisplayUnit(42, SpringConstantUserUnits_Trans).Trim)
                     Else
                         ClipSB.Append(vbTab & vbTab)
@@ -758,7 +759,7 @@ Partial Friend Class CheckValve
                 '-----------------------
                 '
                 If ValveInertiaModel = checkvalveInertiaType.TranslatingDisk Then
-                    If UnitsExist(CStr(ValveClosedForceUser)) Then
+                    If UnitsExist(ValveClosedForceUserUnits) Then
                         ClipSB.Append(vbTab & CStr(ValveClosedForceUser) & vbTab & GetCustomDisplayUnit(36, ValveClosedForceUserUnits).Trim)
                     Else
                         ClipSB.Append(vbTab & vbTab)
