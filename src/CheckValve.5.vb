@@ -519,13 +519,13 @@ Partial Class CheckValve
                     strTranslatingCheckProperties &= "Max Travel Length = N/A" & vbCrLf
                 End If
 
-                If UnitsExist(DiskAreaUser_Trans) Then
+                If UnitsExist(DiskAreaUserUnits_Trans) Then
                     strTranslatingCheckProperties &= "Disk Area = " & DiskAreaUser_Trans & " " & GetCustomDisplayUnit(1, DiskAreaUserUnits_Trans).Trim & vbCrLf
                 Else
                     strTranslatingCheckProperties &= "Disk Area = N/A" & vbCrLf
                 End If
 
-                If UnitsExist(DiskWeightUser_Trans) Then
+                If UnitsExist(DiskWeightUserUnits_Trans) Then
                     strTranslatingCheckProperties &= "Disk Weight = " & DiskWeightUser_Trans & " " & GetCustomDisplayUnit(36, DiskWeightUserUnits_Trans).Trim & vbCrLf
                 Else
                     strTranslatingCheckProperties &= "Disk Weight = N/A" & vbCrLf
@@ -546,13 +546,13 @@ Partial Class CheckValve
                         strTranslatingCheckProperties &= "Fluid Mass = N/A" & vbCrLf
                 End Select
 
-                If UnitsExist(SpringConstantUser_Trans) Then
+                If UnitsExist(SpringConstantUserUnits_Trans) Then
                     strTranslatingCheckProperties &= "Spring Constant = " & SpringConstantUser_Trans & " " & GetCustomDisplayUnit(42, SpringConstantUserUnits_Trans).Trim & vbCrLf
                 Else
                     strTranslatingCheckProperties &= "Spring Constant = N/A" & vbCrLf
                 End If
 
-                If UnitsExist(ValveClosedForceUser) Then
+                If UnitsExist(ValveClosedForceUserUnits) Then
                     strTranslatingCheckProperties &= "Closed Force = " & ValveClosedForceUser & " " & GetCustomDisplayUnit(36, ValveClosedForceUserUnits).Trim & vbCrLf
                 Else
                     strTranslatingCheckProperties &= "Closed Force = N/A" & vbCrLf
