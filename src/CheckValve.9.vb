@@ -499,7 +499,6 @@ Partial Friend Class CheckValve
 				Else
 					mvarPropDefStatus(mvarNumPropDefs) = 1
 				End If
-				mvarNumPropDefs += 1
 			End If
 
 			mvarNumPropDefs = mvarNumPropDefs + 1
@@ -637,7 +636,6 @@ Partial Friend Class CheckValve
 				Else
 					mvarPropDefStatus(mvarNumPropDefs) = 1
 				End If
-				mvarNumPropDefs = mvarNumPropDefs + 1
 			End If
 
 			mvarNumPropDefs = mvarNumPropDefs + 1
