@@ -12,7 +12,7 @@ Partial Public Class CheckValveForceBalance_Form
     Private Sub BTN_ShowCVThetaGraph_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Indexed by grid column, so only elements 2 and 3 are used.
         Dim Cvs(3) As Single
-        Dim I, CvThetaRow, ThetaColumn As Integer
+        Dim I, CvThetaRow, ThetaColumn, PointCount As Integer
         Dim RawData(1) As RawDataSet
         RawData(1) = New RawDataSet
 
@@ -29,8 +29,8 @@ Partial Public Class CheckValveForceBalance_Form
         ElseIf OPT_TranslatingNozzlePlug.Checked Then
             With RawData(1)
                 .ResetNumYGroups(1)
-                .XUnits = ComponentData.ParameterData.PreferredUnits(ParameterUnitsEnum.U_Angle)
-                .YUnits(1) = "Travel Length " & AddParen(CMB_LengthToCGUnits.SelectedItem.Name, False)
+                .XUnits = "Travel Length " & AddParen(CMB_LengthToCGUnits.SelectedItem.Name, False)
+                .YUnits(1) = GRD_CvVsTheta.TextMatrix(0, 2)
             End With
 
             LastColumnToRead = 2
@@ -48,6 +48,7 @@ Partial Public Class CheckValveForceBalance_Form
                         Cvs(ThetaColumn) = CSingle(ToSTR(GetSpecialOutputFlags(3, False)), False, False)
                     End If
                 Next ThetaColumn
+                PointCount += 1
 
                 ' On Error Resume Next stays in force for the rest of this procedure, so in
                 ' EXE_Mode a failed add or graph call is skipped silently instead of stopping.
@@ -60,7 +61,7 @@ Partial Public Class CheckValveForceBalance_Form
         Next CvThetaRow
 
         If OPT_SwingCheck.Checked Then
-            For CvThetaRow = 1 To GRD_CvVsTheta.Rows - 1
+            For CvThetaRow = 1 To PointCount
                 ' Column 3 values below the GetSpecialOutputFlags(0) threshold are replaced by
                 ' values interpolated from group 2.
                 If RawData(1).YValue(CvThetaRow, 2) < GetSpecialOutputFlags(0, True) Then
