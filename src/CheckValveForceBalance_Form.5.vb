@@ -431,6 +431,8 @@ Partial Public Class CheckValveForceBalance_Form
             GD.DrawImage(DiagAlpha, PT)
         End If
 
+        GD.Dispose()
+
         ' The picture is assigned after drawing and uses the same base chosen above.
         If CHK_SwingEnableCounterweight.Checked Then
             PIC_CheckValveDiagram.Image = DiagBaseCW
