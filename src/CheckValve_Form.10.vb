@@ -40,7 +40,7 @@ Partial Friend Class CheckValve_Form
         '^
         If e.Button = MouseButtons.Right Then
             ' mEditGrid is shared with the transient grids. Only this grid hides the mAddTime
-            ' item; the transient handlers show the menu without touching it.
+            ' item; the transient handlers make it and mCvVsTime visible again.
             mAddTime.Visible = False
             mEditGrid.Show(CType(sender, Control), e.X, e.Y)
             ' Cancelling stops the grid from acting on the right-click itself, so only the menu
@@ -594,6 +594,8 @@ Partial Friend Class CheckValve_Form
         '^ e : ...
         '^
         If e.Button = MouseButtons.Right Then
+            mAddTime.Visible = True
+            mCvVsTime.Visible = True
             mEditGrid.Show(CType(sender, Control), e.X, e.Y)
             e.Cancel = True
 
@@ -625,6 +627,8 @@ Partial Friend Class CheckValve_Form
         '^ e : ...
         '^
         If e.Button = MouseButtons.Right Then
+            mAddTime.Visible = True
+            mCvVsTime.Visible = True
             mEditGrid.Show(CType(sender, Control), e.X, e.Y)
             e.Cancel = True
 
@@ -838,6 +842,7 @@ Partial Friend Class CheckValve_Form
 
         'Show form as a dialog box so that rest of GUI is unavailable until dialog is closed
         Call FORM_DesignAlertMgr.ShowDialog(Me)
+        FORM_DesignAlertMgr.Dispose()
 
         ' The manager may have changed the sets, so the list is rebuilt after the dialog closes
         ' and this junction's alerts are checked again afterwards.
