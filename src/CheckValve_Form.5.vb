@@ -346,13 +346,13 @@ Partial Friend Class CheckValve_Form
                 RawDataManager.RemoveRawDataReference(.RawDataFileName, .Number, ScenarioMgr.CurrentNumber)
             End If
 
+            If Not FormJctObj.ImageSize = JctObj(CurrentJctIndex).ImageSize And JctObj(CurrentJctIndex).Selected Then
+                GraphicsChange = True
+            End If
+
             .CopyMeFrom(FormJctObj, 2)
 
         End With
-
-        If Not FormJctObj.ImageSize = JctObj(CurrentJctIndex).ImageSize And JctObj(CurrentJctIndex).Selected Then
-            GraphicsChange = True
-        End If
 
         ' The final transfer runs only for the two normal usages.
         If (FormUsage = GlobalDeclarations.specwinUsageEnum.specwinUsageNormal) Or (FormUsage = GlobalDeclarations.specwinUsageEnum.specwinUsageNormalNoJump) Then DoFinalJctSpecXfer(Me, CurrentJctIndex)
@@ -742,6 +742,7 @@ Partial Friend Class CheckValve_Form
 			End If
 			
 		End With
+		FindWkspcObjFrm.Dispose()
 		
 	End Sub
 	
