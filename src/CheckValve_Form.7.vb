@@ -252,7 +252,7 @@ Partial Friend Class CheckValve_Form
                         End If
                     End If
                     'close
-                    If .YValue(index1, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(index1, 3) > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(index1, 4, ToSTR(.YValue(index1, 3)))
                     Else
                         GRD_LossMultiplier.set_TextMatrix(index1, 4, "")
@@ -265,7 +265,7 @@ Partial Friend Class CheckValve_Form
                         End If
                     End If
                     'full open
-                    If .YValue(index1, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(index1, 5) > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(index1, 6, ToSTR(.YValue(index1, 5)))
                     Else
                         GRD_LossMultiplier.set_TextMatrix(index1, 6, "")
@@ -278,7 +278,7 @@ Partial Friend Class CheckValve_Form
                         End If
                     End If
                     'full closed
-                    If .YValue(index1, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(index1, 7) > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(index1, 8, ToSTR(.YValue(index1, 7)))
                     Else
                         GRD_LossMultiplier.set_TextMatrix(index1, 8, "")
@@ -332,6 +332,7 @@ Partial Friend Class CheckValve_Form
                 Case eOptimizeFlag.CostAndReduced
 
                     If IsAutomatedSizingUsedAny() Then
+                        OPT_IncludeCost_All.Checked = True
                     Else
                         ' Without automated sizing anywhere, a cost-and-reduced flag is shown as
                         ' cost report only.
