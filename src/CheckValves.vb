@@ -132,7 +132,7 @@ Partial Friend Class CheckValve
                 End If
             Else
                 ' Reaching the last entry without a match ends the listing.
-                If Ndx = mvarNumPropDefs Then
+                If Ndx = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
