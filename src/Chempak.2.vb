@@ -184,7 +184,7 @@ Partial Module Chempak
 
             For ig = 1 To JMIXMAX                       ' Suck the Value from the temperature element g 
                 If PER(2, ig) > 0.0# Then               ' Valid Composition
-                    If (T < TMXMIN) Or (T > TMXMAX) Then
+                    If (T <= TMXMIN) Or (T >= TMXMAX) Then
                         Dum = MXLCPRED(ig, itb)
                     Else
                         Dum = MXLCPACT(ig, itb)
