@@ -173,6 +173,10 @@ Partial Module Chempak
         For K = 1 To JMIXMAX
             Sum = Sum + PERMIX(K)
         Next K
+        If Sum = 0.0! Then
+            JMIXERR = 4
+            Exit Sub
+        End If
         ' Fractions are scaled to sum to 1. For example, 2, 3 and 5 become 0.2, 0.3 and 0.5.
         For K = 1 To JMIXMAX
             PERMIX(K) = PERMIX(K) / Sum
