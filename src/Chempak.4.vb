@@ -6,9 +6,8 @@ Partial Module Chempak
     Private Sub FmxPropSave()
 
         Dim JPL1 As Short
-        ' Pads the name with spaces to 40 characters; a name longer than 40 makes PadLeft throw
-        ' ArgumentOutOfRangeException.
-        A40 = MXNAME & "".PadLeft(40 - MXNAME.Length)
+        ' Pads the name with spaces to 40 characters; a name longer than 40 is cut to 40.
+        A40 = (MXNAME & "".PadLeft(40)).Substring(0, 40)
         FMXNAME(IRFMX) = A40
         For JPL1 = 1 To JMIXMAX
             ' Adding 0.01 before storing as Single lets truncation of the stored value recover the
@@ -227,15 +226,17 @@ Partial Module Chempak
         'Get Conditions ITab, JTab Such That:
         'ITab <= I <= (ITab + 1), JTab <= J <= (JTab + 1)
         'I defined with input values TTAB(I), PTAB(J).
+        ITab = JNT - 1
         For JK = 1 To JNT
             ' TTAB must be ascending; ITab becomes the index just below the first entry greater
-            ' than TR, or 0 when TR is below TTAB(1), and is assigned only when such an entry
+            ' than TR, or 0 when TR is below TTAB(1), or JNT - 1 when no such entry
             ' exists.
             If TR < TTAB(JK) Then
                 ITab = JK - 1
                 Exit For
             End If
         Next JK
+        JTab = JNP - 1
         For JL = 1 To JNP
             If PR < PTAB(JL) Then
                 JTab = JL - 1
