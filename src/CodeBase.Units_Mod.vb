@@ -250,16 +250,18 @@ Partial Module Units_Mod
                                  "Jct #" & JctNum & " Back/Exit Temperature " & .BackTemperatureUnits
                         End If
 
-                        If .FlowAreaType = DIAMETER_SPECIFIED Then
-                            CheckAndSetUnits(.FlowAreaUnits, UnitTypeArea, UnitType(UnitTypeArea), _
-                                return_code)
-                            If return_code > 0 Then ErrLocation = ErrLocation & vbNewLine & _
-                                 "Jct #" & JctNum & " Flow Area " & .FlowAreaUnits
-                        Else
+                        ' FlowAreaType 0 is an area; any other value is a diameter (Orifice.vb,
+                        ' GetFlowAreaUnitFamily).
+                        If .FlowAreaType <> 0 Then
                             CheckAndSetUnits(.FlowAreaUnits, UnitTypeLength, UnitType(UnitTypeLength), _
                                 return_code)
                             If return_code > 0 Then ErrLocation = ErrLocation & vbNewLine & _
                                  "Jct #" & JctNum & " Flow Area Diameter" & .FlowAreaUnits
+                        Else
+                            CheckAndSetUnits(.FlowAreaUnits, UnitTypeArea, UnitType(UnitTypeArea), _
+                                return_code)
+                            If return_code > 0 Then ErrLocation = ErrLocation & vbNewLine & _
+                                 "Jct #" & JctNum & " Flow Area " & .FlowAreaUnits
                         End If
 
                         CheckAndSetUnits(.RestrictedAreaUnits, UnitTypeArea, UnitType(UnitTypeArea), _
@@ -492,6 +494,7 @@ Partial Module Units_Mod
 
                 ' Initial flow is checked as volumetric flow for INIT_FLOW and as mass flow for
                 ' INIT_MASS_FLOW. No call is made for any other initial flow type.
+                return_code = 0
                 If .InitialFlowType = INIT_FLOW Then
                     Tempstring = .InitialFlowUnits
                     CheckAndSetUnits(Tempstring, UnitTypeVolFlow, UnitType(UnitTypeVolFlow), return_code)
@@ -596,7 +599,7 @@ Partial Module Units_Mod
         '-------- Design Alerts------------
 
         For PumpConfigIndex = 1 To DesignAlertMgr.NumDesignAlertSets
-            For k = 1 To DesignAlertMgr.NumDesignAlertSets
+            For k = PumpConfigIndex To PumpConfigIndex
                 With DesignAlertMgr.DesignAlertSet(k)
                     ' Parameters in each alert set are numbered from 1. A set with no parameters
                     ' adds nothing.
