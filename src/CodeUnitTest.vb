@@ -108,7 +108,7 @@ Friend Class CodeUnitTest
                 PrintLine(FileNum, "")
                 PrintLine(FileNum, UnitName & "(" & ParamString & ") - FAILURE")
                 For Each result As Tuple(Of String, Object, Object) In ResultValues
-                    PrintLine(FileNum, result.Item1 & " = '" & If(result.Item2.ToString <> "∞", result.Item2.ToString, "NaN") & "'.")
+                    PrintLine(FileNum, result.Item1 & " = '" & If(result.Item2 Is Nothing, "Nothing", result.Item2.ToString) & "'.")
                     PrintLine(FileNum, "Expected '" & result.Item3.ToString & "'.")
                 Next
                 PrintLine(FileNum, "")
