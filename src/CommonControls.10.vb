@@ -6,8 +6,9 @@ Partial Module CommonControls
       ' An Integer compared with Nothing means 0, i.e. not measured yet. The DPI is read once from
       ' the first form passed in and reused for every later form.
       If Graphics.CurrentDPI = Nothing Then
-         Dim g As System.Drawing.Graphics = frm.CreateGraphics()
-         Graphics.CurrentDPI = CInt(g.DpiX)
+         Using g As System.Drawing.Graphics = frm.CreateGraphics()
+            Graphics.CurrentDPI = CInt(g.DpiX)
+         End Using
       End If
       ' At 96 DPI nothing is scaled and the 6.5 point floor below is never applied, not even to
       ' the form font.
