@@ -597,6 +597,14 @@ Partial Module CommonControls
       End If
     End If
 
+    If Double.IsNaN(MajorY2Tick) = False And Double.IsNaN(MinorY2Tick) = False Then
+      If MajorY2Tick > 0 And MinorY2Tick > 0 Then
+        GraphObject.AxisY2.NumericScaleOptions.AutoGrid = False
+        GraphObject.AxisY2.NumericScaleOptions.GridSpacing = MajorY2Tick
+        GraphObject.AxisY2.MinorCount = CInt(MajorY2Tick / MinorY2Tick - 1)
+      End If
+    End If
+
   End Sub
   ''' <summary>
   ''' Version of procedure set the axis to the desired min and max values
