@@ -99,7 +99,7 @@ Partial Module CommonControls
 			If CurrentNode.Tag = TargetTag Then
 				ReturnNode = CurrentNode
 				Return ReturnNode
-			ElseIf PartialMatch And CurrentNode.Tag.ToString.Contains(CStr(TargetTag)) Then
+			ElseIf PartialMatch AndAlso CurrentNode.Tag.ToString.Contains(CStr(TargetTag)) Then
 				ReturnNode = CurrentNode
 				Return ReturnNode
 			Else
@@ -129,7 +129,7 @@ Partial Module CommonControls
 			If CurrentNode.Tag = TargetTag Then
 				ReturnNode = CurrentNode
 				Return ReturnNode
-			ElseIf PartialMatch And CurrentNode.Tag.ToString.Contains(TargetTag) Then
+			ElseIf PartialMatch AndAlso CurrentNode.Tag.ToString.Contains(TargetTag) Then
 				ReturnNode = CurrentNode
 				Return ReturnNode
 			Else
@@ -207,12 +207,10 @@ Partial Module CommonControls
 					Else
 						ChildUsed = False
 					End If
-					' The header for a deeper block is the first same-level row since the last
-					' reset, and ParentUsedFlag starts over for that block.
-					If FirstHeaderRow = 0 Then
-						FirstHeaderRow = MyCurrentRow
-						ParentUsedFlag = False
-					End If
+					' The header for a deeper block is the last same-level row before it, and
+					' ParentUsedFlag starts over for that block.
+					FirstHeaderRow = MyCurrentRow
+					ParentUsedFlag = False
 					MyCurrentRow += 1
 				ElseIf .RowOutlineLevel(MyCurrentRow) > ThisOutlineLevel Then
 					'call ourselves with next lower level
@@ -573,13 +571,13 @@ Partial Module CommonControls
 				' A header's state is set only when the next header is reached, after all its rows
 				' have been checked. The last section is handled after the loop.
 				If ActiveSelectableHeader > -1 Then
-					CheckboxGrid_SetHeaderCheckState(GRD, ActiveSelectableHeader, 0)
+					CheckboxGrid_SetHeaderCheckState(GRD, ActiveSelectableHeader, RowHeaderValue)
 				End If
 				ActiveSelectableHeader = rowid
 			End If
 		Next
 		If ActiveSelectableHeader > -1 Then
-			CheckboxGrid_SetHeaderCheckState(GRD, ActiveSelectableHeader, 0)
+			CheckboxGrid_SetHeaderCheckState(GRD, ActiveSelectableHeader, RowHeaderValue)
 		End If
 		GRD.Visible = True
 	End Sub
@@ -591,7 +589,7 @@ Partial Module CommonControls
 				GRD.SetCellCheck(rowid, 0, CheckEnum.Unchecked)
 			Else
 				'Selectable Row Heading
-				GRD.SetCellCheck(rowid, 0, CheckEnum.TSGrayed)
+				GRD.SetCellCheck(rowid, 0, CheckEnum.TSUnchecked)
 			End If
 		Next
 		GRD.Visible = True
