@@ -43,14 +43,14 @@ Partial Module CommonControls
                 ' A header is rebuilt only on reaching the next header, once all of its children
                 ' have been inverted. Rows above the first header belong to no header.
                 If HeaderLast > -1 Then
-                    CheckboxGrid_SetHeaderCheckState(GRD, HeaderLast)
+                    CheckboxGrid_SetHeaderCheckState(GRD, HeaderLast, RowHeaderValue)
                 End If
                 HeaderLast = GridLoop
             End If
         Next
         ' The last group has no following header, so it is rebuilt here after the loop.
         If HeaderLast > -1 Then
-            CheckboxGrid_SetHeaderCheckState(GRD, HeaderLast)
+            CheckboxGrid_SetHeaderCheckState(GRD, HeaderLast, RowHeaderValue)
         End If
         GRD.Visible = True
     End Sub
@@ -94,7 +94,7 @@ Partial Module CommonControls
 
         GRD.Visible = False
 
-        CheckboxGrid_ExpandAll(GRD)
+        CheckboxGrid_ExpandAll(GRD, RowHeaderValue)
 
         For I As Integer = 0 To GRD.Rows - 1
             If Not GRD.RowData(I) = RowHeaderValue Then
@@ -123,6 +123,7 @@ Partial Module CommonControls
             GridHeaderRow = GridHeaderRow - 1
         End While
 
+        GRD.Visible = True
         Return GridHeaderRow
 
     End Function
@@ -142,9 +143,9 @@ Partial Module CommonControls
         Dim AllChecked As Boolean = True
         Dim atleastOneChecked As Boolean = False
 
-        If GRD.Rows < 2 Then Exit Sub
+        If GRD.Rows < 2 Then GRD.Visible = True : Exit Sub
         ' A header on the last row has no children and keeps its current state.
-        If iHeaderRow = GRD.Rows - 1 Then Exit Sub
+        If iHeaderRow = GRD.Rows - 1 Then GRD.Visible = True : Exit Sub
 
         iStartLookingAt = iHeaderRow + 1
 
