@@ -20,7 +20,7 @@ Partial Module CommonControls
         '02/19/03
         With Grid1
             'Bug.  This should be handled by class module
-            .ColPosition(.Col) = .Cols - 1
+            .ColPosition(Col) = .Cols - 1
             .Cols = .Cols - 1
         End With
 
