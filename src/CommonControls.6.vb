@@ -40,7 +40,8 @@ Partial Module CommonControls
         If TypeOf SourceContainer Is GroupBox Then
             LockFrame(SourceContainer, ActionFlag, DrawLock)
         ElseIf TypeOf SourceContainer Is AFTCheckedGroupBox Then
-            LockAFTFrame(SourceContainer, ActionFlag, DrawLock)
+            LockAFTFrame(SourceContainer, ActionFlag, DrawLock AndAlso _
+             Not (ChangeOnlyIfDifferent AndAlso (SourceContainer.BackgroundImage IsNot Nothing) = ActionFlag))
         ElseIf TypeOf SourceContainer Is Panel Then
             LockPanel(SourceContainer, ActionFlag, DrawLock)
         End If
@@ -607,15 +608,15 @@ Partial Module CommonControls
             LevelRef = .RowOutlineLevel(NodeRow)
             ' A node on the last row has no rows below it, so only the selection is changed.
             If NodeRow < .Rows - 1 Then
-                ' The scan runs to the last row instead of stopping at the next row of equal or
-                ' lower level. Deeper rows in later branches therefore change too. For example, a
-                ' level-1 node at row 5 also affects level-2 rows under a later level-1 node at
-                ' row 20.
+                ' The scan stops at the next row of equal or lower level, so only rows in this
+                ' node's branch change.
                 For row = NodeRow + 1 To .Rows - 1
                     If .RowOutlineLevel(row) > LevelRef Then
                         ' CBool maps 0 to False, which expands, and any nonzero value to True,
                         ' which collapses.
                         .IsCollapsed(row) = CBool(ActionType)
+                    Else
+                        Exit For
                     End If
                 Next
             End If
