@@ -111,12 +111,12 @@ Partial Module CommonControls
                 Case 2
                     For i = 0 To .Items.Count - 1
                         If ItemDataIsObjIndex Then objindex = List1.Items(i).Value Else objindex = PipeIndexFromTag(List1.Items(i).Value)
-                        .SetItemChecked(i, PipeObj(objindex).Selected)
+                        If objindex > 0 Then .SetItemChecked(i, PipeObj(objindex).Selected)
                     Next i
                 Case 3
                     For i = 0 To .Items.Count - 1
                         If ItemDataIsObjIndex Then objindex = List1.Items(i).Value Else objindex = JctIndexFromTag(List1.Items(i).Value)
-                        .SetItemChecked(i, JctObj(objindex).Selected)
+                        If objindex > 0 Then .SetItemChecked(i, JctObj(objindex).Selected)
                     Next i
             End Select
             .Visible = True
@@ -192,12 +192,21 @@ Partial Module CommonControls
         If ToUpperAFT(FontString).EndsWith("]") Then FontString = ToUpperAFT(FontString).Substring(0, FontString.Length - 1)
         Try
             ComponentsLF = FontString.Split(","c)
+            Dim prevKey As String = "", sizeText As String = ""
             For Each Component As String In ComponentsLF
                 parts = Component.Split("="c)
+                ' A size written with a comma decimal separator arrives split into two components.
+                If parts.Length = 1 AndAlso prevKey = "SIZE" Then
+                    sizeText = sizeText & "," & Component.Trim()
+                    fontsize = CDecimalRead(sizeText)
+                    Continue For
+                End If
+                prevKey = ToUpperAFT(parts(0)).Trim()
                 Select Case ToUpperAFT(parts(0)).Trim()
                     Case "NAME"
                         FontName = New FontFamily(parts(1).Trim)
                     Case "SIZE"
+                        sizeText = parts(1).Trim()
                         fontsize = CDecimalRead(parts(1).Trim())
                     Case "STYLE"
                         fontstyle = parts(1).Trim
@@ -425,7 +434,7 @@ Partial Module CommonControls
                 If passed AndAlso val > MaxValue And MaxValueType = magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo Then
                     message2 = "A " & Desciption & " greater than " & ToSTR(MaxValue) & " is not allowed. Please ensure that all " & ParamName & " values meet this requirement."
                     passed = False
-                ElseIf val >= MaxValue And MaxValueType = magnitudeValueTypeEnum.magnitudeGreaterThan Then
+                ElseIf passed AndAlso val >= MaxValue And MaxValueType = magnitudeValueTypeEnum.magnitudeGreaterThan Then
                     message2 = "A " & Desciption & " greater or equal to " & ToSTR(MaxValue) & " is not allowed. Please ensure that all " & ParamName & " values meet this requirement."
                     passed = False
                 End If
