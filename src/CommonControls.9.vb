@@ -402,6 +402,7 @@ Partial Module CommonControls
                         End If
                     End If
                 Next
+                If ret Then Exit For
             Next
         End With
         Return ret
@@ -689,7 +690,7 @@ Partial Module CommonControls
         ' Handlers are detached from each child before that child's own children are handled
         ' and before it is disposed. The starting container itself only gets disposed; its own
         ' handlers are not removed here.
-        For Each CtrlCtr In sourcecontainer.Controls
+        For Each CtrlCtr In sourcecontainer.Controls.Cast(Of Control)().ToList()
             RemoveAllHandlers(CtrlCtr)
             DisposeControls(CtrlCtr)
         Next
@@ -749,13 +750,14 @@ Partial Module CommonControls
         Dim anEvent As Object = keyFI.GetValue(entry)
         Dim nextEntry As Object = nextFI.GetValue(entry)
         'and move to the next one
-        If handlerDel Is Nothing Then Return
+        If handlerDel IsNot Nothing Then
 
-        'if there is a delegate, get the handlers that are registered for this delegate (for this event)
-        Dim callList As System.Delegate() = handlerDel.GetInvocationList
-        If callList IsNot Nothing AndAlso callList.Length > 0 Then
-            'add this entry to the dictionary.
-            dict.Add(anEvent, callList)
+            'if there is a delegate, get the handlers that are registered for this delegate (for this event)
+            Dim callList As System.Delegate() = handlerDel.GetInvocationList
+            If callList IsNot Nothing AndAlso callList.Length > 0 Then
+                'add this entry to the dictionary.
+                dict.Add(anEvent, callList)
+            End If
         End If
 
         ' Walks the chain recursively, one call per node, until "next" is Nothing.
