@@ -80,7 +80,7 @@ Partial Module CommonControls
         Dim Index As Integer = 0
         With LocalTab
             Dim j As Integer
-            For j = 1 To .TabPages.Count
+            For j = 0 To .TabPages.Count - 1
                 If .TabPages(j).Name = LocalKey Then
                     Index = j
                     Exit For
@@ -249,17 +249,17 @@ Partial Module CommonControls
         Dim UseMinYForYLimit As Double = Double.NaN
         Dim UseMaxYForYLimit As Double = Double.NaN
         If Math.Abs(OverlayColumn) > 1 Then
-            If LocalRawDataObj.GetMinYValue(OverlayColumn) IsNot Nothing AndAlso
-                Not LocalRawDataObj.GetMinYValue(OverlayColumn) = CSng(GetSpecialOutputFlags(3, False)) AndAlso
-                Not LocalRawDataObj.GetMinYValue(OverlayColumn) = CSng(GetSpecialOutputFlags(4, False)) Then
-                UseMinYForYLimit = LocalRawDataObj.GetMinYValue(OverlayColumn)
+            If LocalRawDataObj.GetMinYValue(Math.Abs(OverlayColumn)) IsNot Nothing AndAlso
+                Not LocalRawDataObj.GetMinYValue(Math.Abs(OverlayColumn)) = CSng(GetSpecialOutputFlags(3, False)) AndAlso
+                Not LocalRawDataObj.GetMinYValue(Math.Abs(OverlayColumn)) = CSng(GetSpecialOutputFlags(4, False)) Then
+                UseMinYForYLimit = LocalRawDataObj.GetMinYValue(Math.Abs(OverlayColumn))
             Else
                 UseMinYForYLimit = Double.NaN
             End If
-            If LocalRawDataObj.GetMaxYValue(OverlayColumn) IsNot Nothing AndAlso
-                Not LocalRawDataObj.GetMaxYValue(OverlayColumn) = CSng(GetSpecialOutputFlags(3, False)) AndAlso
-                Not LocalRawDataObj.GetMaxYValue(OverlayColumn) = CSng(GetSpecialOutputFlags(4, False)) Then
-                UseMaxYForYLimit = LocalRawDataObj.GetMaxYValue(OverlayColumn)
+            If LocalRawDataObj.GetMaxYValue(Math.Abs(OverlayColumn)) IsNot Nothing AndAlso
+                Not LocalRawDataObj.GetMaxYValue(Math.Abs(OverlayColumn)) = CSng(GetSpecialOutputFlags(3, False)) AndAlso
+                Not LocalRawDataObj.GetMaxYValue(Math.Abs(OverlayColumn)) = CSng(GetSpecialOutputFlags(4, False)) Then
+                UseMaxYForYLimit = LocalRawDataObj.GetMaxYValue(Math.Abs(OverlayColumn))
             Else
                 UseMaxYForYLimit = Double.NaN
             End If
@@ -269,6 +269,7 @@ Partial Module CommonControls
              CDbl(LocalRawDataObj.GetMaxYValue(1)), UseMinYForYLimit, UseMaxYForYLimit, 10, False, False)
         ' Blocks until the user closes the chart window.
         QuickGraph.ShowDialog()
+        QuickGraph.Dispose()
     End Sub
     Friend Sub DisplayMultiQuickGraphsData(ByRef OriginalForm As Form, ByVal LocalRawDataObj As List(Of RawDataSet), ByRef TabTitleList As List(Of String),
         Optional XTitle As List(Of String) = Nothing, Optional YTitle As List(Of String) = Nothing, Optional GraphTitle As List(Of String) = Nothing,
