@@ -116,6 +116,7 @@ Module CommonFiles
         Err.Clear()
         FileName = FileName.Trim
         FileNum = FreeFile()
+        On Error Resume Next
         FileOpen(FileNum, FileName, OpenMode.Input, , OpenShare.Shared)
         If Err.Number = 55 Then 'File already open
             FileOpen_Renamed = True
@@ -165,7 +166,7 @@ Module CommonFiles
             If Length > 0 Then
                 ' The line that starts with EndString is consumed but not written, so the next
                 ' call on the same SourceNum starts after it.
-                If WorkString.Substring(0, Length) = EndString Then Exit Do
+                If WorkString.Length >= Length AndAlso WorkString.Substring(0, Length) = EndString Then Exit Do
             End If
             'Puts WorkString into the Foxpro records to be promoted, NOT the file being read
             PrintLine(TargetFileNum, WorkString)
@@ -337,6 +338,7 @@ ErrorHandler:
             SlashPos = WorkString.IndexOf(RootSeparator)
             Root = UNCSeparator & WorkString.Substring(0, SlashPos + 1)
             WorkString = WorkString.Substring(SlashPos + 1)
+            SlashPos = WorkString.IndexOf(RootSeparator)
 
         Else
             ' Don't know how to trim, return original value
