@@ -801,7 +801,7 @@ ErrHandler:
 
 		CurveSum = CurveSum
 		For Indexer = 2 To CurveOrder
-			CurveSum = CurveSum + (Factorial(Indexer - 1) * LocalConstant(Indexer) * Math.Pow(XVal, Indexer - 2))
+			CurveSum = CurveSum + (Indexer * (Indexer - 1) * LocalConstant(Indexer) * Math.Pow(XVal, Indexer - 2))
 		Next
 
 		GetPolySecondDerivative = CurveSum
@@ -819,7 +819,7 @@ ErrHandler:
 
 		CurveSum = CurveSum
 		For Indexer = 2 To CurveOrder
-			CurveSum = CurveSum + (Factorial(Indexer - 1) * LocalConstant(Indexer) * Math.Pow(XVal, Indexer - 2))
+			CurveSum = CurveSum + (Indexer * (Indexer - 1) * LocalConstant(Indexer) * Math.Pow(XVal, Indexer - 2))
 		Next
 
 		GetPolySecondDerivativeD = CurveSum
@@ -1967,7 +1967,7 @@ ErrHandler:
 		TempSng = Param1 / Param2
 		' Example: 7 and 3 give a quotient of 2.333 and a whole part of 2, so the remainder is
 		' (2.333 - 2)*3 = 1.
-		TempInt = CInt(TempSng - 0.5)
+		TempInt = CInt(Math.Floor(TempSng))
 		Remainder = (TempSng - TempInt) * Param2
 	End Function
 
@@ -2735,6 +2735,7 @@ ExitFunction:
 				Y = Y + LocalConstants(i) * Math.Pow(X, i)
 				If i > 0 Then DY = DY + i * LocalConstants(i) * Math.Pow(X, i - 1)
 			Next
+			If DY = 0.0# Then DY = 0.00000000001
 			X = X - (Y / DY)
 			' -- if new root is invalid, use small divergence to make root diverge to non root
 			' -- Note: this fix emphasizes the nature of the smooth Newton's method steps,
@@ -2811,6 +2812,7 @@ ExitFunction:
 			If ExpPos = 1 Then FormatString = FormatString & "E+0"
 
 			Number = Format(FlowVal, FormatString) 'replaces "0.00E+00" style formats here
+			If INeg = 1 Then Number = "-" & Number
 
 			If ExpPos = 0 Then
 				Len1 = Number.Length
