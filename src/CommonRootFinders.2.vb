@@ -267,10 +267,10 @@ Partial Module CommonRootFinders
                             If DebugLevel = RootFinderDebugEnum.Verbose Then Debug.Print("---Bracket Search: Attempt search by division")
                             DivisionCurrentCount = 0
                             ' The range is split into DivisionCount equal steps, searched upward
-                            ' from the low bracket. Example: ends 0 and 10 with DivisionCount 5
+                            ' from the lower end. Example: ends 0 and 10 with DivisionCount 5
                             ' give a width of 2 and a first probe at 2.
                             DivisionWidth = Abs((VarAt(BracketHigh_Index) - VarAt(BracketLow_Index)) / DivisionCount)
-                            AddEvaluationToQueue(VarAt(BracketLow_Index) + DivisionWidth)
+                            AddEvaluationToQueue(Min(VarAt(BracketLow_Index), VarAt(BracketHigh_Index)) + DivisionWidth)
                             BracketSearchState = BracketSearchStateEnum.Division
                         End If
                     Else
@@ -404,8 +404,9 @@ Partial Module CommonRootFinders
         ''' ShowDialog blocks until the chart window is closed.
         ''' </summary>
         Friend Sub ShowChart()
-            Dim TestForm As New EvaluationChart(Evaluations)
-            TestForm.ShowDialog()
+            Using TestForm As New EvaluationChart(Evaluations)
+                TestForm.ShowDialog()
+            End Using
         End Sub
 
         ''' <summary>
