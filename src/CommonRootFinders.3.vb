@@ -906,8 +906,8 @@ Partial Module CommonRootFinders
         Protected Overrides Function IsConverged() As Boolean
 
             ' Refreshes the tolerance that CalcNextIteration reads. _BisectWidth is already half
-            ' the bracket, so the width test below compares a quarter of the bracket with the
-            ' tolerance: best 1 and contra 3 give a tested value of 0.5.
+            ' the bracket, so the width test below compares half of the bracket with the
+            ' tolerance: best 1 and contra 3 give a tested value of 1.
             Me._BracketTolerance = Me.BracketTolerance(Me.VarAt(Me._BestPoint_Index))
 
             If Me.ObjAt(Me.CurrentEval_Index) = 0 Then
@@ -916,7 +916,7 @@ Partial Module CommonRootFinders
             ElseIf Me._AllowSmallObjConvergence AndAlso Math.Abs(Me.ObjAt(Me.CurrentEval_Index)) < Me.AbsoluteTolerance Then
                 Return True
 
-            ElseIf Math.Abs(Me.ObjAt(Me._BestPoint_Index)) = 0 OrElse Math.Abs(Me._BisectWidth) / 2 <= Me._BracketTolerance Then
+            ElseIf Math.Abs(Me.ObjAt(Me._BestPoint_Index)) = 0 OrElse Math.Abs(Me._BisectWidth) <= Me._BracketTolerance Then
                 'this condition is satisfied when the bisection bounds are sufficiently close to the root
                 'not when the root alone is close enough
                 Return True
@@ -944,6 +944,7 @@ Partial Module CommonRootFinders
 
             ElseIf Me.DebugLevel = RootFinderDebugEnum.Verbose Then
 
+#If DEBUG Then
                 Debug.Print("Iteration #" & Me.IterationCount.ToString("D4") & vbTab _
                             & "Variable: " & String.Format("{0,24:E16}", Me.VarAt(Me.CurrentEval_Index)) & vbTab _
                             & "Objective: " & String.Format("{0,24:E16}", Me.ObjAt(Me.CurrentEval_Index)) & vbTab _
@@ -953,6 +954,7 @@ Partial Module CommonRootFinders
                             & "State: " & Me.State.ToString & vbTab _
                             & "Bracket Low: " & String.Format("{0,24:E16}", Me.VarAt(Me.BracketLow_Index)) & vbTab _
                             & "Bracket High: " & String.Format("{0,24:E16}", Me.VarAt(Me.BracketHigh_Index)))
+#End If               'DEBUG
 
             End If
 
