@@ -92,8 +92,8 @@ Partial Module CommonRootFinders
                 Me.IterationError = RootFinderErrorEnum.UndefinedFunction
             End If
 
-            ' A zero first or second derivative is also marked UndefinedFunction.
-            If Derivative = 0 Or SecondDeriv = 0 Then Me.IterationError = RootFinderErrorEnum.UndefinedFunction
+            ' A zero first derivative is also marked UndefinedFunction.
+            If Derivative = 0 Then Me.IterationError = RootFinderErrorEnum.UndefinedFunction
 
             ' Add to evaluation list
             Me.AddRecordToEvaluationList(New Double() {Variable, Objective, Derivative, SecondDeriv})
