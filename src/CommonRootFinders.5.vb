@@ -989,10 +989,10 @@ Partial Module CommonRootFinders
 													  Return (x ^ 3 - 200)
 												  End Function,
 								.DerivativeToTest = Function(ByVal x As Double) As Double
-														Return 3 * x
+														Return 3 * x ^ 2
 													End Function,
 								.SecondDerivativeToTest = Function(ByVal x As Double) As Double
-															  Return 3
+															  Return 6 * x
 														  End Function,
 								.InitialGuess = -5,
 								 .GuessOffsetAbsolute = 2,
@@ -1019,10 +1019,10 @@ Partial Module CommonRootFinders
 													  Return (x ^ 3 - 200)
 												  End Function,
 								.DerivativeToTest = Function(ByVal x As Double) As Double
-														Return 3 * x
+														Return 3 * x ^ 2
 													End Function,
 								.SecondDerivativeToTest = Function(ByVal x As Double) As Double
-															  Return 3
+															  Return 6 * x
 														  End Function,
 								.InitialGuess = -5,
 								 .GuessOffsetAbsolute = 2,
@@ -1046,10 +1046,10 @@ Partial Module CommonRootFinders
 													  Return (x ^ 3 - 200)
 												  End Function,
 								.DerivativeToTest = Function(ByVal x As Double) As Double
-														Return 3 * x
+														Return 3 * x ^ 2
 													End Function,
 								.SecondDerivativeToTest = Function(ByVal x As Double) As Double
-															  Return 3
+															  Return 6 * x
 														  End Function,
 								 .InitialGuess = -5,
 								 .GuessOffsetAbsolute = 2,
@@ -1074,10 +1074,10 @@ Partial Module CommonRootFinders
 													  Return (x ^ 3 - 200)
 												  End Function,
 								.DerivativeToTest = Function(ByVal x As Double) As Double
-														Return 3 * x
+														Return 3 * x ^ 2
 													End Function,
 								.SecondDerivativeToTest = Function(ByVal x As Double) As Double
-															  Return 3
+															  Return 6 * x
 														  End Function,
 								 .InitialGuess = -5,
 								 .GuessOffsetAbsolute = 2,
@@ -1110,7 +1110,7 @@ Partial Module CommonRootFinders
 														' Same guard as the function, so the function and
 														' both of its derivatives share one defined region.
 														If x < 2.5 Then Return Double.NaN
-														Return Math.E ^ x * (x * (2 * x ^ 3 - 12 * x ^ 2 + 1 * x - 5) * Math.Cos(x) / x + (2 * x ^ 4 - 8 * x ^ 3 - 11 * x ^ 2 - 5 * x + 5) * Math.Sin(x)) / x ^ 2
+														Return Math.E ^ x * (x * (2 * x ^ 3 - 12 * x ^ 2 + 1 * x - 5) * Math.Cos(x) + (2 * x ^ 4 - 8 * x ^ 3 - 11 * x ^ 2 - 5 * x + 5) * Math.Sin(x)) / x ^ 2
 													End Function,
 								.SecondDerivativeToTest = Function(ByVal x As Double) As Double
 															  ' Same guard as the function and first derivative.
