@@ -199,6 +199,7 @@ Module CommonStrings
             Exit Function
         End If
 
+        Do
         ' If found, check that if "precede" character exists, it is not a number
         If FoundPos > 0 Then
             If IsNumeric(InString.Substring(FoundPos - 1, 1)) Then
@@ -219,7 +220,11 @@ Module CommonStrings
             End If
         End If
 
-        Return ExactNumFoundFlag
+        If ExactNumFoundFlag Then Return True
+        ExactNumFoundFlag = True
+        FoundPos = InString.IndexOf(CheckNum, FoundPos - CheckNum.Length + 1)
+        Loop While FoundPos <> -1
+        Return False
 
     End Function
 
@@ -254,7 +259,7 @@ Module CommonStrings
             ValidNumFlag = False
             ThousandSepFlag = False
             ConvertFractionStr = CSingle(UseWholeStr, ValidNumFlag, ThousandSepFlag)
-            LocalFraction = RightX(LocalFraction, NumCharPos)
+            LocalFraction = RightX(LocalFraction, NumCharPos + 1)
         End If
 
         ' Now that whole number has been removed, do main set up of vars, etc.
@@ -316,11 +321,11 @@ Module CommonStrings
         If IPos >= 0 And IPos <= LocalLen Then
             ' Valid position - create output string
             OutputString = LeadingChars
-            If IPos >= StartLIndex Then
+            If IPos >= StartLIndex And StartLIndex > 0 Then
                 OutputString = OutputString + LocalString.Substring(IPos - StartLIndex, StartLIndex - 1)
             End If
             OutputString = OutputString + "^|^"
-            If OutputLen > 0 Then OutputString = OutputString + LocalString.Substring(IPos - 1, OutputLen)
+            If OutputLen > 0 Then OutputString = OutputString + LocalString.Substring(Math.Max(IPos - 1, 0), OutputLen)
         Else
             ' Error
             If String.IsNullOrEmpty(LocalString) Then
@@ -646,10 +651,10 @@ Module CommonStrings
 
         If SpaceFoundAt >= 0 And NewlineFoundAt >= 0 Then
             ' Use the one (space or newline) that comes first
-            DelimiterAt = Minimum(SpaceFoundAt, NewlineFoundAt) - 1
+            DelimiterAt = Minimum(SpaceFoundAt, NewlineFoundAt)
         Else
             If NewlineFoundAt >= 0 Then
-                DelimiterAt = NewlineFoundAt - 1
+                DelimiterAt = NewlineFoundAt
             Else
                 ' Only space was found or no space is found
                 DelimiterAt = SpaceFoundAt
@@ -1554,7 +1559,7 @@ Module CommonStrings
         ' Find beginning and end of specified field
         For LoopIndex = 1 To FieldNumber
             StartPos = EndPos
-            If StartPos + 1 >= CostRefersToName.Length Then
+            If LoopIndex > 1 AndAlso StartPos + 1 >= CostRefersToName.Length Then
                 ' Error: Couldn't find specified field in reference string - indicate error
                 ' by reurning an empty string
                 ReturnString = ""
@@ -1688,7 +1693,7 @@ Module CommonStrings
             End While
 
             PrintLine(FileNum, strwork.Substring(0, StringPos))
-            strwork = strwork.Substring(StringPos + 1)
+            strwork = strwork.Substring(StringPos + If(strwork.Substring(StringPos, 1) = " ", 1, 0))
         End While
         ' Add ending newline
         PrintLine(FileNum, strwork.Trim)
@@ -1909,7 +1914,7 @@ Module CommonStrings
 
         ' Going left, the counter climbs at each ")" and falls at each "("; the "(" met while the
         ' count is 1 pairs with the last ")".
-        For FirstIndex = PreserveCountAtLast - 1 To 0 Step -1
+        For FirstIndex = PreserveCountAtLast To 0 Step -1
 
             If InString.Substring(FirstIndex, 1) = ParenStartSymbol And ParenCounter = 1 Then
                 ' Exit if counter is about to be decremented to 0
@@ -2044,7 +2049,7 @@ Module CommonStrings
         StringIndex = OutputName.IndexOf(SearchName)
         If StringIndex > 1 Then
             ' Result found
-            Return OutputName.Substring(0, StringIndex - 2)
+            Return OutputName.Substring(0, StringIndex)
         End If
 
         ' Find name to strip from string
@@ -2054,7 +2059,7 @@ Module CommonStrings
         StringIndex = OutputName.IndexOf(SearchName)
         If StringIndex > 1 Then
             ' Result found
-            Return OutputName.Substring(0, StringIndex - 2)
+            Return OutputName.Substring(0, StringIndex)
         End If
 
         ' Find name to strip from string
@@ -2064,7 +2069,7 @@ Module CommonStrings
         StringIndex = OutputName.IndexOf(SearchName)
         If StringIndex > 1 Then
             ' Result found
-            Return OutputName.Substring(0, StringIndex - 2)
+            Return OutputName.Substring(0, StringIndex)
         End If
 
         ' No match found return original string
@@ -2954,7 +2959,7 @@ Module CommonStrings
                 ColNum = ColNum * 26 + (asc - AFTtoAsc("A") + 1)
             ElseIf asc >= AFTtoAsc("0") And asc <= AFTtoAsc("9") Then
                 If rownumflag = 0 Then
-                    rownumflag = LoopCounter
+                    rownumflag = LoopCounter + 1
                 End If
                 RowNum = RowNum * 10 + (asc - AFTtoAsc("0"))
             Else
@@ -3036,6 +3041,7 @@ Module CommonStrings
         ' added. Without CountAtStart, MaxCount -1 never matches, so reading stops only at the
         ' first failed field.
         Do
+            If FieldCount = MaxCount Then Exit Do
             GetIntegerData(LocalDataLine, LoopIndex, SepType, Result, ErrNum)
             If ErrNum = 0 Then
                 ResultList.Add(Result)
