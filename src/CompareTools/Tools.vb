@@ -61,14 +61,14 @@ Public Module Tools
                 For Each C As Control In T.Controls
                     ExportLog.Add($"Processing Control: {C.Name}")
                     If TypeOf C Is RENVEVIATabPage = False Then
-                        ExportLog.Add($"WARNING: Unexpected Control Type Encountered: '{GetType(Control).ToString}'. Control skipped!")
+                        ExportLog.Add($"WARNING: Unexpected Control Type Encountered: '{C.GetType.ToString}'. Control skipped!")
                         Continue For
                     End If
 
                     For Each subC As Control In C.Controls
                         ExportLog.Add($"Processing Child Control: {subC.Name}")
                         If TypeOf subC Is DradaVan = False AndAlso TypeOf subC Is System.Windows.Forms.ListBox = False AndAlso TypeOf subC Is TreeList = False Then
-                            ExportLog.Add($"WARNING: Child Control is unexpected type:'{GetType(Control).ToString}'. Control skipped!")
+                            ExportLog.Add($"WARNING: Child Control is unexpected type:'{subC.GetType.ToString}'. Control skipped!")
                             Continue For
                         End If
 
@@ -493,6 +493,7 @@ Public Module Tools
 
     Public Function GetGraphs(ByRef Batch As Compare_Export, ByRef ExportLog As List(Of String)) As Dictionary(Of String, Compare_Export.Model.Graph)
         Dim ExportData As New Dictionary(Of String, Compare_Export.Model.Graph)
+        Dim GraphProcessStarted As Boolean = False
 
         Try
             ExportLog.Add("Starting Graph Export.")
@@ -540,11 +541,14 @@ Public Module Tools
 
             ' Save graph to disk
             FORMMDI.GraphList.GraphProcessStart(True)
+            GraphProcessStarted = True
 
             ' Returning here leaves before the closing steps at the end of the loop, so the graph
-            ' tab is not closed and GraphProcessEnd is not called.
+            ' tab is closed and the graph process ended before returning.
             If CurrentGraphSets.Count = 0 Then
                 ExportLog.Add("There are no graph list items. Stop export.")
+                GraphProcessStarted = False
+                CloseGraphProcess()
                 Return New Dictionary(Of String, Compare_Export.Model.Graph)()
             End If
             Dim FolderCount = 0
@@ -592,9 +596,9 @@ Public Module Tools
                             NewTrace.XAxisTitle = Axis.XTitle
                             ' Titles are expected in the form "Name (Unit)". For "Temperature
                             ' (F)", "(" is at 12, so Substring(0, 11) gives "Temperature" with the
-                            ' space dropped. If the title has no "(", IndexOf returns -1,
-                            ' Substring throws, and the rest of the graph export ends.
-                            NewTrace.XAxisParameter = Axis.XTitle.Substring(0, Axis.XTitle.IndexOf("(") - 1)
+                            ' space dropped. If the title has no "(" after its first character,
+                            ' the whole title is used.
+                            NewTrace.XAxisParameter = If(Axis.XTitle.IndexOf("(") > 0, Axis.XTitle.Substring(0, Axis.XTitle.IndexOf("(") - 1), Axis.XTitle)
 
                             ' Output axis strings (e.g., temperature (Fahrenheit))
                             If TypeOf (Axis.GraphInstruction) Is AFTGraphInstruction_Standard Then
@@ -614,7 +618,7 @@ Public Module Tools
                                 ' with ")".
                                 NewTrace.XAxisUnit = Axis.XTitle.Substring(Axis.XTitle.IndexOf("(") + 1, Axis.XTitle.Length - Axis.XTitle.IndexOf("(") - 2)
                                 NewTrace.YAxisTitle = Axis.YTitles(0)
-                                NewTrace.YAxisParameter = Axis.YTitles(0).Substring(0, Axis.YTitles(0).IndexOf("(") - 1)
+                                NewTrace.YAxisParameter = If(Axis.YTitles(0).IndexOf("(") > 0, Axis.YTitles(0).Substring(0, Axis.YTitles(0).IndexOf("(") - 1), Axis.YTitles(0))
                                 NewTrace.YAxisUnit = Axis.YTitles(0).Substring(Axis.YTitles(0).IndexOf("(") + 1, Axis.YTitles(0).Length - Axis.YTitles(0).IndexOf("(") - 2)
                             End If
 
@@ -657,15 +661,23 @@ Public Module Tools
             Next
             ' Finally, close graph
             ExportLog.Add("Close graph tab, reset views, end graph process.")
+            GraphProcessStarted = False
             FormGraphTabber.TabbedView1.Controller.Close(FORMGraph.docTabMain)
             FormGraphTabber.SetTabStyles()
             FORMGraphData.Visible = True
             FORMMDI.GraphList.GraphProcessEnd(True, False)
             ExportLog.Add("Graph Export complete.")
         Catch ex As Exception
-            ' An exception anywhere in this Try also skips the closing steps. The window and graph
-            ' guide were already restored above.
+            ' An exception after the graph process started runs the closing steps here. The window
+            ' and graph guide were already restored above.
             ExportLog.Add($"ERROR: Unexpected error in graph export: {ex.ToString}")
+            If GraphProcessStarted Then
+                Try
+                    CloseGraphProcess()
+                Catch closeEx As Exception
+                    ExportLog.Add($"ERROR: Unexpected error closing graph process: {closeEx.ToString}")
+                End Try
+            End If
         End Try
 
         Return ExportData
@@ -675,6 +687,13 @@ Public Module Tools
 #End Region
 
 #Region "Support Functions"
+
+    Private Sub CloseGraphProcess()
+        FormGraphTabber.TabbedView1.Controller.Close(FORMGraph.docTabMain)
+        FormGraphTabber.SetTabStyles()
+        FORMGraphData.Visible = True
+        FORMMDI.GraphList.GraphProcessEnd(True, False)
+    End Sub
 
     ''' <summary>
     ''' Writes the whole batch as indented JSON to ParameterOutput.AFTTESTSUMMARY in
