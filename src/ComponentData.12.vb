@@ -460,6 +460,7 @@ Partial Module ComponentData
             ' every later junction. The data lists are still cleared below.
             For JctIndex As Integer = 1 To MaxJctIndex Step 1
                 If JctObj(JctIndex).GoJunction Is Nothing Then
+                    Continue For
                 ElseIf JctObj(JctIndex).GoJunction.Document Is Nothing Then
                 Else
                     JctObj(JctIndex).GoJunction.Document.Remove(JctObj(JctIndex).GoJunction.AFTLabel)
@@ -794,7 +795,7 @@ Partial Module ComponentData
                         OverwriteOption = 1
                         Exit Sub
                     End If
-                    Dim form As New General_RadioButtons_Form
+                    Using form As New General_RadioButtons_Form
                     With form
                         .Text = "Raw Data Change Options"
                         Dim str As String = "More than one object is using this " & MessageString & "."
@@ -829,6 +830,7 @@ Partial Module ComponentData
                             OverwriteOption = 3
                         End If
                     End With
+                    End Using
                 End If
             Else
                 If (RawDataManager(TempRawDataObj.TempObjIndex).NumRefObjects = 0) Then
