@@ -204,14 +204,15 @@ Partial Module ComponentData
                         ModelName &= vbCrLf & "n = " & ViscosityData(GlobalDeclarations.ViscosityConstantEnum.nHB)
                      End If
                      If ViscosityData.NSLDataUsed <> 0 Then
-                        Dim Results = ViscosityData.NSLData
+                        Dim Results = New RawDataSet
+                        Results.CopyMeFrom(ViscosityData.NSLData)
                         Results.HeaderColumnNames.Clear()
                         Results.HeaderColumnNames.Add("")
                         Results.HeaderColumnNames.Add("Shear Rate")
                         Results.HeaderColumnNames.Add("Shear Stress")
                         Results.CurveType = GlobalDeclarations.curvefittypeEnums.curvefittypePolynomial
                         ' Returning here skips the final assignment below. Before it goes back,
-                        ' the data set's headers are replaced by a blank column, Shear Rate and
+                        ' the copied data set's headers are replaced by a blank column, Shear Rate and
                         ' Shear Stress, and its curve type is set to polynomial.
                         Return System.Tuple.Create(Of String, RawDataSet)(ModelName, Results)
                      End If
@@ -238,7 +239,8 @@ Partial Module ComponentData
                         ModelName &= vbCrLf & "τo = " & ViscosityData(GlobalDeclarations.ViscosityConstantEnum.Tau0) & " " & ViscosityData.ViscosityConstantUnits(GlobalDeclarations.ViscosityConstantEnum.Tau0)
                      End If
                      If ViscosityData.NSLDataUsed <> 0 Then
-                        Dim Results = ViscosityData.NSLData
+                        Dim Results = New RawDataSet
+                        Results.CopyMeFrom(ViscosityData.NSLData)
                         Results.HeaderColumnNames.Clear()
                         Results.HeaderColumnNames.Add("")
                         Results.HeaderColumnNames.Add("Shear Rate")
@@ -271,7 +273,8 @@ Partial Module ComponentData
                         ModelName &= vbCrLf & "τo = " & ViscosityData(GlobalDeclarations.ViscosityConstantEnum.syHB) & " " & ViscosityData.ViscosityConstantUnits(GlobalDeclarations.ViscosityConstantEnum.Tau0)
                      End If
                      If ViscosityData.NSLDataUsed <> 0 Then
-                        Dim Results = ViscosityData.NSLData
+                        Dim Results = New RawDataSet
+                        Results.CopyMeFrom(ViscosityData.NSLData)
                         Results.HeaderColumnNames.Clear()
                         Results.HeaderColumnNames.Add("")
                         Results.HeaderColumnNames.Add("Shear Rate")
@@ -386,9 +389,8 @@ Partial Module ComponentData
             Me.FractionUnitsType = OtherSystemData.FractionUnitsType
             Me.InterpolationAccuracy = OtherSystemData.InterpolationAccuracy
             Me.DatabaseSource = OtherSystemData.DatabaseSource
-            ' IncludeProjectFluids only guards this copy. The slurry and solids definition blocks
-            ' below rebuild the fluid list without checking it, so ALL_SECTIONS_IN_GROUP copies
-            ' the fluids even when it is False.
+            ' IncludeProjectFluids guards this copy. The slurry and solids definition blocks
+            ' below rebuild the fluid list too, checking it only for ALL_SECTIONS_IN_GROUP.
             If IncludeProjectFluids = True Then
                Me.NumberOfProjectFluids = OtherSystemData.NumberOfProjectFluids
                ' ReDim to the count gives slots 0 to N. Slot 0 stays Nothing and fluids live in 1
@@ -472,7 +474,7 @@ Partial Module ComponentData
          ' The fluid list is rebuilt here as well as in the fluid block, so an
          ' ALL_SECTIONS_IN_GROUP copy builds it up to three times, each pass replacing the
          ' previous array.
-         If Section = CodeBase.AnalysisSetup.Section.SSL_SlurryDefinition Or Section = Section.ALL_SECTIONS_IN_GROUP Then
+         If Section = CodeBase.AnalysisSetup.Section.SSL_SlurryDefinition Or (Section = Section.ALL_SECTIONS_IN_GROUP AndAlso IncludeProjectFluids) Then
             Me.DatabaseSource = OtherSystemData.DatabaseSource
             Me.NumberOfProjectFluids = OtherSystemData.NumberOfProjectFluids
             ReDim Me.ProjectFluid(Me.NumberOfProjectFluids)
@@ -489,7 +491,7 @@ Partial Module ComponentData
             Me.SlurryCalcMethod = OtherSystemData.SlurryCalcMethod
          End If
 
-         If Section = CodeBase.AnalysisSetup.Section.SSL_SolidsDefinition Or Section = Section.ALL_SECTIONS_IN_GROUP Then
+         If Section = CodeBase.AnalysisSetup.Section.SSL_SolidsDefinition Or (Section = Section.ALL_SECTIONS_IN_GROUP AndAlso IncludeProjectFluids) Then
             Me.DatabaseSource = OtherSystemData.DatabaseSource
             Me.NumberOfProjectFluids = OtherSystemData.NumberOfProjectFluids
             ReDim Me.ProjectFluid(Me.NumberOfProjectFluids)
