@@ -141,7 +141,7 @@ Partial Module Output_Mod
         With LocalTab
             ' Pages are scanned in order and the first match wins. A non-empty TabKey takes
             ' precedence over TabTag. With neither given, or with no match, 0 is returned.
-            For TabNo = 1 To .TabPages.Count
+            For TabNo = 0 To .TabPages.Count - 1
                 If Not String.IsNullOrEmpty(TabKey) Then
                     If .TabPages(TabNo).Text = TabKey Then
                         LocalIndex = TabNo
@@ -171,8 +171,8 @@ Partial Module Output_Mod
         Dim TabNo As Integer
 
         With LocalTab
-            ' Same rules as the TabControl overload, but matching uses the page Name and indexes
-            ' from 0. A result of 0 therefore cannot tell the first page apart from no match.
+            ' Same rules as the TabControl overload, but matching uses the page Name. A result
+            ' of 0 cannot tell the first page apart from no match.
             For TabNo = 0 To .TabPages.Count - 1
                 If Not String.IsNullOrEmpty(TabName) Then
                     If .TabPages(TabNo).Name = TabName Then
