@@ -110,4 +110,18 @@ Public Class BatchRunTests
         Assert.That(Flows(0), [Is].EqualTo(2.59).Within(0.5).Percent)
     End Sub
 
+    ' A batch's test export (an entry TEST_EXPORT_ACTIVE before its models, SolveMod.40.vb) gathers
+    ' each model's graphs (CompareTools.Tools.GetGraphs); for a model with no graph list items it
+    ' ends the graph process as it does after exporting graphs, the main window's controls enabled.
+    <Test>
+    Public Sub TestExportOfModelWithoutGraphsEndsTheGraphProcess()
+        StartBehindLicenceCheck()
+        NewModelClearingOutput()
+        Dim ExportLog As New List(Of String)
+        Dim Graphs = CompareTools.Tools.GetGraphs(New CompareTools.Compare_Export, ExportLog)
+        Assert.That(Graphs, [Is].Empty)
+        Assert.That(ExportLog, Has.None.StartsWith("ERROR"))
+        Assert.That(FORMMDIControls.Enabled, [Is].True)
+    End Sub
+
 End Class
