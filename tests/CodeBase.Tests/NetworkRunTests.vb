@@ -199,4 +199,15 @@ Public Class NetworkRunTests
         End Try
     End Sub
 
+    ' A repeating transient (a junction's Repeat Transient) reads its table at the run time's
+    ' remainder on the table's span (SolveMod.6.vb): a table of 0 to 2 s is read at 0 s after two
+    ' whole spans (4 s) and after three (6 s) alike, and at 1 s after 7 s.
+    <Test>
+    Public Sub RepeatingTransientStartsAgainAfterEachWholeSpan()
+        StartBehindLicenceCheck()
+        Dim Table As New RawDataSet With {.MinXSolver = 0, .MaxXSolver = 2}
+        Assert.That({GetLocalTransientTime(4, Table, True), GetLocalTransientTime(6, Table, True), GetLocalTransientTime(7, Table, True)},
+                    [Is].EqualTo({0, 0, 1}).Within(0.0001))
+    End Sub
+
 End Class
