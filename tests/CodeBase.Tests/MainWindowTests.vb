@@ -72,4 +72,13 @@ Public Class MainWindowTests
         Assert.That(layers.TreeList_Layer.FindNodeByID(0), [Is].SameAs(roots(0)))
     End Sub
 
+    ' The start window's recent files and the database windows show long paths shortened
+    ' (TrimFileName): a UNC path keeps its server and drops whole folders after it.
+    <Test>
+    Public Sub LongUncPathIsShortenedByWholeFolders()
+        StartBehindLicenceCheck()
+        Assert.That(CommonFiles.TrimFileName("\\Server\Share\Models\Line1.fth", 30),
+                    [Is].EqualTo("\\Server\...\Models\Line1.fth"))
+    End Sub
+
 End Class
