@@ -178,7 +178,9 @@ Partial Friend Class ReliefValve_Form
             ' With Top = 40 and Height = 24 it starts at 40 + (24 - 16) / 2 = 44, so the 16 px
             ' image is centred.
             Dim DrawRectangle As New Rectangle(New Point(y, x), ImageSize)
+            e.DrawCell()
             e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, DrawRectangle)
+            e.Handled = True
         End If
     End Sub
 
