@@ -32,7 +32,9 @@ Partial Class Spray_Form
         Dim ha As Integer = e.Bounds.Left - iconSize.Width + 10
         Dim va As Integer = e.Bounds.Top + (e.Bounds.Height - iconSize.Height) / 2
         Dim iconRect As New Rectangle(ha, va, iconSize.Width, iconSize.Height)
+        e.DrawCell()
         e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, iconRect)
+        e.Handled = True
     End Sub
     Private Sub GRD_Transient_EnterCell(sender As C1FlexGrid, e As RowColEventArgs) _
         Handles GRD_TransientData_SecondTransient.MouseEnterCell, GRD_TransientData_FirstTransient.MouseEnterCell
