@@ -241,7 +241,9 @@ Partial Friend Class Spray_Form
                 ' - 16) / 2 = 2.5, which rounds to 2.
                 Dim RectY As Integer = e.Bounds.Top + (e.Bounds.Height - iconSize.Height) / 2
                 Dim rect As Rectangle = New Rectangle(RectX, RectY, iconSize.Width, iconSize.Height)
+                e.DrawCell()
                 e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
+                e.Handled = True
 
             End If
         End If
