@@ -146,11 +146,15 @@ Partial Friend Class Tank_Form
             ' Text that is not a number is flagged only in the loss factor columns, but a negative
             ' number is flagged in any column.
             If E.Col = 2 Or E.Col = 3 Then
+                E.DrawCell()
                 E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
+                E.Handled = True
             End If
         Else    'numeric
             If CommonNumbers.CSingle(content, False, False) < 0 Then         'this is an error condition
+                E.DrawCell()
                 E.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, rect)
+                E.Handled = True
             Else
             End If
         End If
