@@ -386,7 +386,7 @@ Partial Friend Class ControlValve
                                     TextOut.Append(" outlet")
                                 End If
                                 TextOut.Append(vbCrLf).Append(vbTab).Append("Event Second Location: Pipe ").Append(ToSTR(mvarEventSecondObject(Index)))
-                                If mvarEventSecondLocation(Index) = 0 Then
+                                If mvarEventSecondLocation(Index) = 1 Then
                                     TextOut.Append(" inlet")
                                 Else
                                     TextOut.Append(" outlet")
