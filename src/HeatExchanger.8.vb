@@ -154,7 +154,7 @@ Partial Friend Class HeatExchanger
                                     sbTextData.Append(" outlet")
                                 End If
                                 sbTextData.Append(ControlChars.NewLine & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(j)))
-                                If mvarEventSecondLocation(j) = 0 Then
+                                If mvarEventSecondLocation(j) = 1 Then
                                     sbTextData.Append(" inlet")
                                 Else
                                     sbTextData.Append(" outlet")
