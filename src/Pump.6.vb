@@ -251,7 +251,7 @@ Partial Friend Class Pump
 
                                 End If
                                 messageBuilder.Append(ControlChars.NewLine).Append(vbTab).Append("Event Second Location: Pipe ").Append(CommonStrings.ToSTR(mvarEventSecondObject(I)))
-                                If mvarEventSecondLocation(I) = 0 Then
+                                If mvarEventSecondLocation(I) = 1 Then
                                     messageBuilder.Append(" inlet")
 
                                 Else
