@@ -112,7 +112,7 @@ Partial Friend Class Spray
                                     sb.Append(" outlet")
                                 End If
                                 sb.Append(ControlChars.NewLine).Append(ControlChars.Tab).Append("Event Second Location: Pipe ").Append(ToSTR(mvarEventSecondObject(Index)))
-                                If mvarEventSecondLocation(Index) = 0 Then
+                                If mvarEventSecondLocation(Index) = 1 Then
                                     sb.Append(" inlet")
                                 Else
                                     sb.Append(" outlet")
