@@ -340,7 +340,7 @@ Partial Class Tank
                                     SB.Append(" outlet")
                                 End If
                                 SB.Append(vbCrLf).Append(vbTab).Append("Event Second Location: Pipe ").Append(ToSTR(mvarEventSecondObject(i)))
-                                If mvarEventSecondLocation(i) = 0 Then
+                                If mvarEventSecondLocation(i) = 1 Then
                                     SB.Append(" inlet")
                                 Else
                                     SB.Append(" outlet")
