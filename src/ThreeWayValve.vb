@@ -2127,7 +2127,7 @@ Friend Class ThreeWayValve
                                     TempString = TempString & " outlet"
                                 End If
                                 TempString = TempString & vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(ValveIndex))
-                                If mvarEventSecondLocation(ValveIndex) = 0 Then
+                                If mvarEventSecondLocation(ValveIndex) = 1 Then
                                     TempString = TempString & " inlet"
                                 Else
                                     TempString = TempString & " outlet"
