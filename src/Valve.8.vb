@@ -78,10 +78,7 @@ Partial Friend Class Valve
                                     OutString.Append(" outlet")
                                 End If
                                 OutString.Append(vbCrLf).Append(vbTab).Append("Event Second Location: Pipe ").Append(ToSTR(mvarEventSecondObject(i)))
-                                ' Here 0 means inlet, while the first location above treats 1
-                                ' as inlet. Keep each test as it is or the inlet and outlet
-                                ' labels swap.
-                                If mvarEventSecondLocation(i) = 0 Then
+                                If mvarEventSecondLocation(i) = 1 Then
                                     OutString.Append(" inlet")
                                 Else
                                     OutString.Append(" outlet")
