@@ -31,7 +31,7 @@ Partial Class ControlValve
         '------------------------------
         'Add details for the control valve type
         With GEGrid
-            For P = 0 To .Rows - 1
+            For P = .Rows - 1 To 0 Step -1
                 If (.Cell(CellPropertySettings.flexcpText, P, 3)) = "Inlet Elevation" Then
                     .TextMatrix(P, 3) = "Elevation"
                 Else
