@@ -720,7 +720,7 @@ Class DeadEnd
 		Dim TempOption As Integer
 		
 		With GEGrid
-			For i = 0 To .Rows - 1
+			For i = .Rows - 1 To 0 Step -1
 				If GEGrid.Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
 					GEGrid.TextMatrix(i, 3) = "Elevation"
 				ElseIf GEGrid.Cell(CellPropertySettings.flexcpText, i, 3) = "Outlet Elevation" Then 
