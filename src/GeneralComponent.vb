@@ -348,7 +348,7 @@ Friend Class GeneralComponent
         With GEGrid
             ' In the common junction rows, the inlet elevation row is relabelled Elevation and the
             ' outlet elevation row is removed.
-            For Counter = 0 To .Rows - 1
+            For Counter = .Rows - 1 To 0 Step -1
                 If .Cell(CellPropertySettings.flexcpText, Counter, 3) = "Inlet Elevation" Then
                     .TextMatrix(Counter, 3) = "Elevation"
                 ElseIf .Cell(CellPropertySettings.flexcpText, Counter, 3) = "Outlet Elevation" Then
