@@ -37,7 +37,7 @@ Partial Friend Class HeatExchanger
   With GEGrid
    ' A heat exchanger shows one elevation. The inlet row is relabelled to plain "Elevation" and
    ' the outlet row is dropped.
-   For i = 0 To .Rows - 1
+   For i = .Rows - 1 To 0 Step -1
     If .Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then .TextMatrix(i, 3) = "Elevation" Else If .Cell(CellPropertySettings.flexcpText, i, 3) = "Outlet Elevation" Then .RemoveItem(i)
    Next i
   End With
