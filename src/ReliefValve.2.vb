@@ -38,7 +38,7 @@ Partial Friend Class ReliefValve
         With GEGrid
             ' A relief valve shows one elevation, so the inlet row is relabelled and the outlet
             ' row is removed.
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 If .Cell(0, i, 3) = "Inlet Elevation" Then
                     .TextMatrix(i, 3) = "Elevation"
                 ElseIf .Cell(0, i, 3) = "Outlet Elevation" Then
