@@ -351,7 +351,7 @@ Friend Class Venturi
         With GEGrid
             ' Merges the common grid's two elevation rows into one by renaming the inlet row and
             ' removing the outlet row.
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
                     .TextMatrix(i, 3) = "Elevation"
                 ElseIf .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, i, 3) = "Outlet Elevation" Then
