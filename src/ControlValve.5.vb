@@ -72,7 +72,7 @@ Partial Friend Class ControlValve
             Else
                 ' In fetch mode this marks that nothing after PrevLineNumber matched, so 0 and an
                 ' empty string end the iteration.
-                If i = mvarNumPropDefs Then
+                If i = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     'Reached the end of the array
                     PrevLineNumber = 0
                     DefinedString = ""
