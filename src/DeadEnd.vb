@@ -186,7 +186,7 @@ Class DeadEnd
 							Exit For
 						End If
 					Else
-						If SearchIndex = mvarNumPropDefs Then
+						If SearchIndex = mvarNumPropDefs And PrevLineNumber >= 0 Then
 							PrevLineNumber = 0
 							DefinedString = ""
 						End If
