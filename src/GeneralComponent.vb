@@ -1082,7 +1082,7 @@ Friend Class GeneralComponent
                             Exit For
                         End If
 
-                    ElseIf Counter = mvarNumPropDefs Then
+                    ElseIf Counter = mvarNumPropDefs And PrevLineNumber >= 0 Then
                         ' There are no more lines with this return status
                         PrevLineNumber = 0
                         DefinedString = ""
