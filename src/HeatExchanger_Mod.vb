@@ -496,7 +496,7 @@ Partial Friend Class HeatExchanger
                     PrevLineNumber = i
                     Exit For
                 End If
-                If i = mvarNumPropDefs Then
+                If i = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
