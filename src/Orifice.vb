@@ -1441,7 +1441,7 @@ Friend Class Orifice
                         'Showing properties of a specific status only, going thru entire
                         'array but not at specific requested status
                         'Loop ends here if reach top of array without finding another line of desired status
-                        If n = mvarNumPropDefs Then
+                        If n = mvarNumPropDefs And PrevLineNumber >= 0 Then
                             PrevLineNumber = 0
                             DefinedString = ""
                         End If
