@@ -488,7 +488,7 @@ Partial Friend Class Pipe_Cls
 					Exit Sub
 				End If
 			Else
-				If i = mvarNumPropDefs Then
+				If i = mvarNumPropDefs And PrevLineNumber >= 0 Then
 					PrevLineNumber = 0
 					DefinedString = ""
 				End If
