@@ -165,7 +165,7 @@ Partial Friend Class Pump
             Else
                 ' In entry mode, reaching the last entry without a match ends the listing with
                 ' PrevLineNumber 0.
-                If i = mvarNumPropDefs Then
+                If i = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
