@@ -736,7 +736,7 @@ Partial Friend Class ReliefValve
                 'Line displays a different status.
                 'If it is the last line, but a line has been
                 'found, return 0 for PrevLineNumber.
-                If CurrentLine = mvarNumPropDefs Then
+                If CurrentLine = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                     Exit Sub	'we're past all values in group
