@@ -1425,7 +1425,7 @@ Friend Class Screen_Cls
                             Exit For
                         End If
                     Else
-                        If SearchIndex = mvarNumPropDefs Then
+                        If SearchIndex = mvarNumPropDefs And PrevLineNumber >= 0 Then
                             'tripped end of search loop
                             PrevLineNumber = 0
                             DefinedString = ""
