@@ -302,7 +302,7 @@ Friend Class Separator
                         Exit For
                     End If
                 Else
-                    If Index = mvarNumPropDefs Then
+                    If Index = mvarNumPropDefs And PrevLineNumber >= 0 Then
                         PrevLineNumber = 0
                         DefinedString = ""
                     End If
