@@ -585,7 +585,7 @@ Partial Friend Class Spray
                     ' matches every line.
                     If mvarPropDefStatus(i) <> ReturnStatus And ReturnStatus <> 2 Then
                         ' Reaching the last line without a match signals the end of the list.
-                        If i = mvarNumPropDefs Then
+                        If i = mvarNumPropDefs And PrevLineNumber >= 0 Then
                             PrevLineNumber = 0
                             DefinedString = ""
                         End If
