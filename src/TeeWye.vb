@@ -403,7 +403,7 @@ Friend Class TeeWye
                             Exit For
                         End If
                     Else
-                        If CheckingIndex = mvarNumPropDefs Then
+                        If CheckingIndex = mvarNumPropDefs And PrevLineNumber >= 0 Then
                             'Searched to the end of the list
                             PrevLineNumber = 0
                             DefinedString = ""
