@@ -1066,7 +1066,7 @@ Friend Class ThreeWayValve
                         PrevLineNumber = Localindex
                         Exit For
                     End If
-                ElseIf Localindex = mvarNumPropDefs Then
+                ElseIf Localindex = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
