@@ -502,7 +502,7 @@ Partial Friend Class Valve
 							Exit For
 						End If
 					Else
-						If Line = mvarNumPropDefs Then
+						If Line = mvarNumPropDefs And PrevLineNumber >= 0 Then
 							PrevLineNumber = 0
 							DefinedString = ""
 						End If
