@@ -1276,7 +1276,7 @@ Friend Class Venturi
                             PrevLineNumber = i
                             Exit For
                         End If
-                    ElseIf i = mvarNumPropDefs Then
+                    ElseIf i = mvarNumPropDefs And PrevLineNumber >= 0 Then
                         'end of the list and no more found
                         PrevLineNumber = 0
                         DefinedString = ""
