@@ -117,4 +117,26 @@ Public Class JunctionWindowTests
         Assert.That(J2.Name, [Is].EqualTo("Control Valve"))
     End Sub
 
+    ' Counting a junction's property lines of one status (a negative line number, as the check
+    ' list's count asks) gives as many as listing them one by one: a new smooth bend given only
+    ' its r/D has that defined line last, and its undefined lines were counted as none.
+    <Test>
+    Public Sub BendPropertyCountMatchesListedLines()
+        ModelWithJunction(JunctionTypeEnum.ELBOW, "90")
+        J2.JElbow.ElbowType = elbowTypeEnum.elbowTypeSmooth
+        J2.JElbow.R_D = 1
+        Dim Extended As Boolean = False
+        J2.IsJctDefined(Extended)
+        For Status As Integer = 0 To 1
+            Dim Listed As Integer = 0, Line As Integer = 0, Text As String = ""
+            Do
+                J2.GetPropertyDefinedString(Line, Status, True, Text)
+                If Line > 0 Then Listed += 1
+            Loop While Line > 0 AndAlso Listed < 100
+            Dim Count As Integer = -1
+            J2.GetPropertyDefinedString(Count, Status, True, Text)
+            Assert.That(Count, [Is].EqualTo(Listed), "status " & Status)
+        Next
+    End Sub
+
 End Class
