@@ -123,4 +123,19 @@ Public Class WorkspacePanelTests
         Assert.That(Profile.Last().Values(0), [Is].EqualTo(89.79).Within(0.5).Percent)
     End Sub
 
+    ' Cycling the bookmarks forward, before any was visited, passes over a bookmark whose junction
+    ' is gone and selects the next one (the cycle stopped at the first).
+    <Test>
+    Public Sub NextBookmarkPassesOverDeletedJunction()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        Dim Marks As New Bookmark
+        Marks.AddBookmark(9, ObjTypeEnum.JctTag)
+        Marks.AddBookmark(2, ObjTypeEnum.JctTag)
+        Assert.That(JctObj(JctTagRegister.GetObjIndexFromTag(2)).Selected, [Is].False)
+        Marks.CycleBookmark(1)
+        Assert.That(JctObj(JctTagRegister.GetObjIndexFromTag(2)).Selected, [Is].True)
+    End Sub
+
 End Class
