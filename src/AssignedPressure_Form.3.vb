@@ -324,6 +324,7 @@ Partial Friend Class AssignedPressure_Form
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = Nothing
             JumpToJctIndex = Nothing
+            AllObjectsFORM.Dispose()
             Exit Sub
         End If
 
@@ -371,6 +372,7 @@ Partial Friend Class AssignedPressure_Form
             Me.Close()
         End If
 
+        AllObjectsFORM.Dispose()
     End Sub
 
 
