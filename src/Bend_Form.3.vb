@@ -208,6 +208,7 @@ Partial Friend Class Bend_Form
             End If
         End If
 
+        Form.Dispose()
     End Sub
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
         If EXE_MODE Then On Error Resume Next
