@@ -259,6 +259,7 @@ Partial Friend Class ControlValve_Form
                 'The form is being unloaded
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
                 Me.Close()
+                FindWkspcObjForm.Dispose()
                 Exit Sub
             End If
 
@@ -274,9 +275,11 @@ Partial Friend Class ControlValve_Form
             'The form is being unloaded
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
+            FindWkspcObjForm.Dispose()
             Exit Sub
         End If
 
+        FindWkspcObjForm.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
