@@ -459,6 +459,7 @@ Friend Class Deadend_Form
         If FindObj.DialogResult = Windows.Forms.DialogResult.Cancel Or FindObj.JumpToJctIndex = TmpInt Then
             Me.BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0 : JumpToJctIndex = 0
+            FindObj.Dispose()
             Exit Sub
         End If
         If FindObj.JumpToJctIndex > 0 Then
@@ -481,6 +482,7 @@ Friend Class Deadend_Form
             FORMInput.JumpToPipeIndex = JumpToPipeIndex : 'UPGRADE_WARNING: Couldn't resolve default property of object SelectObjectGraphics().isSelected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             Call SelectObjectGraphics(-JumpToPipeIndex, False) : DialogResult = System.Windows.Forms.DialogResult.OK : Me.Close()
         End If
+        FindObj.Dispose()
     End Sub
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
         If UnloadJctData() = False Then Exit Sub
