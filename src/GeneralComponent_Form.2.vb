@@ -528,6 +528,7 @@ Partial Friend Class GeneralComponent_Form
                 End If
             End If
         End If
+        JumpFrm.Dispose()
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
