@@ -581,6 +581,7 @@ Partial Friend Class HeatExchanger_Form
         End If
 
 
+        FRM_Jump.Dispose()
     End Sub
 
     Private Sub BTN_OK_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_OK.Click
