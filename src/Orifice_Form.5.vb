@@ -287,6 +287,7 @@ Partial Friend Class Orifice_Form
         If FindObjectFormObj.DialogResult = System.Windows.Forms.DialogResult.Cancel Or FindObjectFormObj.JumpToJctIndex = OldJctIndex Then
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0 : JumpToJctIndex = 0
+            FindObjectFormObj.Dispose()
             Exit Sub
         End If
 
@@ -322,6 +323,7 @@ Partial Friend Class Orifice_Form
             Me.Close()
         End If
 
+        FindObjectFormObj.Dispose()
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
