@@ -154,6 +154,7 @@ Partial Friend Class Pipe_Form
 
 		End If
 
+		FindObjForm.Dispose()
 	End Sub
 
 	Private Sub BTN_SizingSummary_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SizingSummary.Click
