@@ -102,6 +102,7 @@ Partial Friend Class ReliefValve_Form
 			BTN_Cancel.Enabled = False
 			JumpToPipeIndex = 0
 			JumpToJctIndex = 0
+			Frm.Dispose()
 			Exit Sub
 		End If
 		
@@ -141,6 +142,7 @@ Partial Friend Class ReliefValve_Form
 			Close()
 		End If
 		
+        Frm.Dispose()
 	End Sub
 
 	Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
