@@ -70,6 +70,7 @@ Partial Friend Class Screen_Form
 					
 					JumpToPipeIndex = 0
 					JumpToJctIndex = 0
+					FindWkspcObjectsForm.Dispose()
 					Exit Sub
 					
 				Else 'different junction type so close, saving jump information
@@ -92,6 +93,7 @@ Partial Friend Class Screen_Form
 				Me.Close()
 			End If
 		End If
+		FindWkspcObjectsForm.Dispose()
 	End Sub
 	
 	Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
