@@ -108,6 +108,7 @@ Partial Friend Class Spray_Form
 			Me.BTN_Cancel.Enabled = False
 			JumpToPipeIndex = 0
 			JumpToJctIndex = 0
+			FindJctForm.Dispose()
 			Exit Sub
 		End If
 
@@ -155,6 +156,7 @@ Partial Friend Class Spray_Form
 
 		End If
 
+		FindJctForm.Dispose()
 	End Sub
 
 	Private Sub BTN_ChangeIcon_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_ChangeIcon.Click
