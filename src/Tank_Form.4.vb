@@ -244,6 +244,7 @@ Partial Friend Class Tank_Form
             End If
         End If
 
+        frmJump.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
