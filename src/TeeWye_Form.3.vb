@@ -248,6 +248,7 @@ Partial Friend Class TeeWye_Form
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            Form_Find.Dispose()
             Exit Sub
         End If
 
@@ -269,6 +270,7 @@ Partial Friend Class TeeWye_Form
 
         End If
 
+        Form_Find.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_ChangeIcon.Click
