@@ -73,6 +73,7 @@ Partial Friend Class Valve_Form
             Me.Close()
         End If
 ExitSub:
+        JumpForm.Dispose()
     End Sub
 
     Private Sub BTN_OK_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_OK.Click
