@@ -449,6 +449,7 @@ EventExitSub:
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
 
+            SelectJumpForm.Dispose()
             Exit Sub
         End If
 
@@ -489,9 +490,11 @@ EventExitSub:
             SelectObjectGraphics(-JumpToPipeIndex, False)
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
+            SelectJumpForm.Dispose()
             Exit Sub
         End If
 
+        SelectJumpForm.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
