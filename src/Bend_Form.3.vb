@@ -109,6 +109,7 @@ Partial Friend Class Bend_Form
         End If
 
 
+        CostForm.Dispose()
     End Sub
     Private Sub TXT_Notes_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Notes.Leave
         Call CheckNotesOnTab(TAB_Notes, TXT_Notes.Text)
