@@ -535,6 +535,7 @@ Partial Friend Class CheckValve_Form
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CostAppObj.Dispose()
     End Sub
 
     Private Sub BTN_SizingSummary_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
