@@ -505,6 +505,7 @@ Partial Friend Class ControlValve_Form
 			FillJctCostInfo(LST_CostsInfo, FormJctObj)
 		End If
 
+		tmpcost.Dispose()
 	End Sub
 
 	Private Sub CHK_DefaultFailure_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
