@@ -209,6 +209,7 @@ Partial Friend Class GeneralComponent_Form
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CostFrm.Dispose()
     End Sub
 
     Private Sub GRD_LossMultiplier_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_LossMultiplier.AfterEdit
