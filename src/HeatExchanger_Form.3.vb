@@ -546,6 +546,7 @@ Partial Friend Class HeatExchanger_Form
             Call Junction_Mod.FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
 		
+		ThisCostForm.Dispose()
 	End Sub
 
 	Private Sub CHK_HeatTransferSecondary_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_HeatTransferSecondary.CheckStateChanged
