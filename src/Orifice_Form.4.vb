@@ -188,6 +188,7 @@ Partial Friend Class Orifice_Form
             'no change on cancel
         End If
 
+        jCostApp.Dispose()
     End Sub
     Private Sub CHK_ElevationSame_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles CHK_ElevationSame.CheckStateChanged
         Select Case CHK_ElevationSame.CheckState
