@@ -360,6 +360,7 @@ Partial Friend Class Pipe_Form
             FormPipeObj.CopyMeFrom(PipeObj(0), 2)
             FillPipeCostInfo(Me.LST_CostsInfo, FormPipeObj)
         End If
+        Screen.Dispose()
     End Sub
 
 End Class
