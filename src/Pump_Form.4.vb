@@ -403,6 +403,7 @@ Partial Friend Class Pump_Form
         End If
 
 
+        CostForm.Dispose()
     End Sub
 
     Private Sub FRM_ImpellerRatio_CheckedChanged()
