@@ -403,6 +403,7 @@ Partial Friend Class ReliefValve_Form
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
 
+        CostAppMgr_formRv.Dispose()
     End Sub
 
     Private Sub mEditGrid_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs)
