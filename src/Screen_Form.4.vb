@@ -673,6 +673,7 @@ Partial Friend Class Screen_Form
 
         End If
 
+        newCostAppMgr.Dispose()
     End Sub
 
     ''' <summary>
