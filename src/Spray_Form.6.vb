@@ -566,6 +566,7 @@ Partial Friend Class Spray_Form
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
 
+        CostDialog.Dispose()
     End Sub
 
 
