@@ -245,6 +245,7 @@ Partial Friend Class Tank_Form
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CostAppMgr.Dispose()
     End Sub
 
     Private Sub GRD_TankVolume_KeyDownEdit(ByVal eventSender As System.Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles GRD_TankVolume.KeyDownEdit
