@@ -589,6 +589,7 @@ Partial Friend Class TeeWye_Form
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
 
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub CMB_Pipes_a_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_Pipes_a.DropDownClosed
