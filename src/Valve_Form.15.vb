@@ -73,6 +73,7 @@ Partial Friend Class Valve_Form
             '// Update the display
             Junction_Mod.FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        MgrForm.Dispose()
     End Sub
     Private Sub BTN_Constants_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Constants.Leave
         ButtonFlash(False)
