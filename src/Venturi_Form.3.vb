@@ -674,6 +674,7 @@ Partial Friend Class Venturi_Form
             Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
 
+        costf.Dispose()
     End Sub
 
     Private Sub CHK_ElevationSame_CheckStateChanged(eventSender As Object, eventArgs As EventArgs) Handles CHK_ElevationSame.CheckStateChanged
