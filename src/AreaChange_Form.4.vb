@@ -199,6 +199,7 @@ Partial Friend Class AreaChange_Form
         End If
 
         Call CheckDesignAlertsOnTab()
+        popupform.Dispose()
     End Sub
 
     Private Sub LST_DesignAlerts_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
