@@ -302,6 +302,7 @@ Partial Friend Class AssignedFlow_Form
 			Next
 		End If
 		CheckDesignAlertsOnTab()
+		frmDAMgr.Dispose()
 	End Sub
 #End Region 'Design Alert Events
 
