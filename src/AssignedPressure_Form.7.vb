@@ -25,6 +25,7 @@ Partial Friend Class AssignedPressure_Form
         Next
 jump:
         CheckDesignAlertsOnTab()
+        SelectDA.Dispose()
     End Sub
 
     Private Sub OPT_HeatType_Temperature_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_HeatType_Temperature.CheckedChanged
