@@ -587,6 +587,7 @@ Partial Friend Class ControlValve_Form
             Next i
         End If
         CheckDesignAlertsOnTab()
+        DADialog.Dispose()
     End Sub
 
     Private Sub ArrangeSetpointFrame()
