@@ -413,6 +413,7 @@ Partial Friend Class GeneralComponent_Form
             Next
         End If
         CheckDesignAlertsOnTab()
+        frm.Dispose()
     End Sub
 #End Region
 
