@@ -461,6 +461,7 @@ Partial Friend Class HeatExchanger_Form
         End If
 
         Call CheckDesignAlertsOnTab()
+        Design_Alert_Mgr.Dispose()
     End Sub
 
     Private Sub GRA_HeatRateCurve_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GRA_HeatRateCurve.Click
