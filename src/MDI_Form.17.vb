@@ -72,6 +72,7 @@ Partial Friend Class MDI_Form
 	Friend Sub MNU_Tools_DesignAlerts()
 		Dim DesignAlertMgrForm As New DesignAlertMgr_Form 'add/edit custom design alerts and set critical warnings
 		DesignAlertMgrForm.ShowDialog()
+		DesignAlertMgrForm.Dispose()
 	End Sub
 	Friend Sub MNU_tools_MultiConditionEvents()
 		Dim TransEventManagerForm As New TransEventManager_Form
