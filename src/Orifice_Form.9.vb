@@ -179,6 +179,7 @@ ErrHandler:
         End If
         CheckDesignAlertsOnTab()
 
+        DA_Mgr_Form.Dispose()
     End Sub
     Private Function IsFlowAreaOK_TODO() As Boolean
         ' Purpose:
