@@ -223,6 +223,7 @@ Partial Friend Class Pump_Form
 
         CheckDesignAlertsOnTab()
 
+        mDesignAlertMgr.Dispose()
     End Sub
 
     Private Sub OPT_Type_FixedCompressionRatio_CheckedChanged(sender As Object, e As EventArgs)
