@@ -254,6 +254,7 @@ Partial Friend Class Screen_Form
 		End If
 
 		CheckDesignAlertsOnTab()
+		Form.Dispose()
 	End Sub
 	Private Sub LST_DesignAlerts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged
 		CheckDesignAlertsOnTab()
