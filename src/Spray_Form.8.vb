@@ -549,6 +549,7 @@ Partial Friend Class Spray_Form
 
         CheckDesignAlertsOnTab()
 
+        Frm.Dispose()
     End Sub
     Private Sub GRD_TransientData_FirstTransient_KeyDownEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles GRD_TransientData_FirstTransient.KeyDownEdit
         If e.Modifiers = System.Windows.Forms.Keys.Control And e.KeyCode = System.Windows.Forms.Keys.V Then
