@@ -463,6 +463,7 @@ Partial Friend Class Tank_Form
         Call CheckDesignAlertsOnTab()
 
 
+                ManagerForm.Dispose()
     End Sub
 
 #End Region
