@@ -382,6 +382,7 @@ Partial Friend Class TeeWye_Form
 		End If
 		'Check all tabs for "built-in" design alert enabling.
 		CheckDesignAlertsOnTab()
+		DAform.Dispose()
 	End Sub
 
 #End Region
