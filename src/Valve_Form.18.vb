@@ -167,6 +167,7 @@ Partial Class Valve_Form
         End If
         CheckDesignAlertsOnTab()
 
+        DAManagerForm.Dispose()
     End Sub
 
 
