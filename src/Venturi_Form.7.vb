@@ -541,6 +541,7 @@ Partial Friend Class Venturi_Form
         End If
 
         CheckDesignAlertsOnTab()
+        MgrForm.Dispose()
     End Sub
 #End Region
 
