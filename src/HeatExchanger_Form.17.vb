@@ -374,9 +374,9 @@ Partial Class HeatExchanger_Form
     ''' </summary>
     Private Sub CreateFlyoutTips()
 
-        'Remove all fly-outs on the form before building the refreshed set
+        'Remove and dispose all fly-outs on the form before building the refreshed set
         For Each c As Control In Me.Controls
-            If TypeOf c Is AFTTooltipFlyout Then Me.Controls.Remove(c)
+            If TypeOf c Is AFTTooltipFlyout Then Me.Controls.Remove(c) : c.Dispose()
         Next
 
 
