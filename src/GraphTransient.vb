@@ -96,7 +96,7 @@ Friend Class GraphTransient
             Case GlobalDeclarations.GraphProfileEnum.GraphProfileDensityStagnation, GlobalDeclarations.GraphProfileEnum.GraphProfileDensityStatic
                 ConvFactor = Convert_From_lbm_ft3(TempYUnits)
             Case GlobalDeclarations.GraphProfileEnum.GraphProfileEnthalpyStagnation, GlobalDeclarations.GraphProfileEnum.GraphProfileEnthalpyStatic
-                ConvFactor = Convert_To_Btu_p_lbm(TempYUnits)
+                ConvFactor = Convert_From_Btu_p_lbm(TempYUnits)
             Case GlobalDeclarations.GraphProfileEnum.GraphProfileMassFlowrate
                 ConvFactor = Convert_from_lbm_s(TempYUnits, -1, -1, -1)
             Case GlobalDeclarations.GraphProfileEnum.GraphProfileSpecificHeat
