@@ -62,4 +62,16 @@ Public Class ApiServiceTests
         Assert.That(Replies(5), [Is].EqualTo(Replies(4)))
     End Sub
 
+    ' Opening through the API a model file that does not exist is refused with the API's message,
+    ' and the program leaves its API-call state, so a later open by the user asks its questions.
+    <Test>
+    Public Sub RefusedModelOpenEndsTheApiCall()
+        StartBehindLicenceCheck()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Api As New AFTAPI.AFTAPIService
+        Dim Reply = Api.AFTAPIOpenExistingModel(IO.Path.Combine(IO.Path.GetTempPath(), "NoSuchModel.aro"))
+        Assert.That(Reply, [Is].Not.Empty)
+        Assert.That(AFTAPI.APICall, [Is].False)
+    End Sub
+
 End Class

@@ -71,4 +71,46 @@ Public Class ApiSetValueTests
         RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
     End Sub
 
+    ' A screen's CdA and a relief valve's CdA (loss type 1), set through the API in inches2, reach
+    ' the junction set: the screen's own CdA, and the relief valve's in the units given.
+    <Test>
+    Public Sub ScreenAndReliefValveCdAReachTheirJunctions()
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Api.AFTAPICreateNewModel()
+        Api.AFTAPIAddJctByCoords(JunctionTypeEnum.SCREEN_LOSS, 1, 100, 200)
+        Api.AFTAPIAddJctByCoords(JunctionTypeEnum.RELIEF_VALVE, 2, 500, 200)
+        JctObj(2).JReliefValve.LossType = 1
+        Dim Replies = {
+            Api.AFTAPISetScreenValue(1, AFTAPIParameters.APIParamJunctionScreenInput.CdA, "2", "inches2"),
+            Api.AFTAPISetReliefValveValue(2, AFTAPIParameters.APIParamJunctionReliefValveInput.CdA, "3", "inches2")}
+        Assert.That(Replies, Has.All.Contains("<error>None</error>"))
+        Assert.That(JctObj(1).JScreen.RestrictedArea, [Is].EqualTo(2.0F).Within(0.001))
+        Assert.That(JctObj(1).JScreen.RestrictedAreaUnits, [Is].EqualTo("inches2"))
+        Assert.That(JctObj(2).JReliefValve.RestrictedArea, [Is].EqualTo(3.0F).Within(0.001))
+        Assert.That(JctObj(2).JReliefValve.RestrictedAreaUnits, [Is].EqualTo("inches2"))
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
+    ' A valve's back pressure (exit to a back pressure) takes pressure units through the API; a
+    ' length unit is refused and the back pressure kept.
+    <Test>
+    Public Sub ValveBackPressureTakesPressureUnitsOnly()
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Api.AFTAPICreateNewModel()
+        Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 1, 100, 200)
+        JctObj(1).JValve.ExitType = -1
+        Dim BackPres = AFTAPIParameters.APIParamJunctionValveInput.BackPres
+        Assert.That(Api.AFTAPISetValveValue(1, BackPres, "30", "psia"), Does.Contain("<error>None</error>"))
+        Assert.That(Api.AFTAPISetValveValue(1, BackPres, "50", "feet"), Does.Contain("User units are incompatible"))
+        Assert.That(JctObj(1).JValve.BackPressure, [Is].EqualTo(30.0F).Within(0.001))
+        Assert.That(JctObj(1).JValve.BackPressureUnits, [Is].EqualTo("psia"))
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
 End Class

@@ -94,4 +94,15 @@ Public Class ScenarioTests
         Assert.That(Grid, Has.Some.EndsWith("|Length|100 feet|250 feet"), String.Join(vbLf, Grid))
     End Sub
 
+    ' A rename through the API that the scenario manager refuses (an empty name) is reported as an
+    ' error, and the scenario keeps its name.
+    <Test>
+    Public Sub RefusedApiRenameIsReported()
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        Dim BasePath As String = ScenarioMgr.Scenario(1).FullPath
+        Assert.That(Api.AFTAPIRenameScenario(BasePath, ""), Does.StartWith("Error"))
+        Assert.That(ScenarioMgr.Scenario(1).FullPath, [Is].EqualTo(BasePath))
+    End Sub
+
 End Class
