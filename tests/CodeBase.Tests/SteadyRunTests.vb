@@ -354,4 +354,34 @@ Public Class SteadyRunTests
         Assert.That(Middle.Values(0), [Is].EqualTo(HandMidPressure).Within(0.5).Percent)
     End Sub
 
+    ' Graph Results plots the static enthalpy along the pipe in the units chosen (kJ/kg): at the
+    ' inlet it is the pipe's inlet enthalpy in those units.
+    <Test>
+    Public Sub ProfileGraphPlotsTheEnthalpyInTheUnitsChosen()
+        RunOnePipeAirModel()
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_GraphResults.PerformClick()
+                                     With FORMGraphData.tvw_ProfileParameters
+                                         .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
+                                         .tvw_Params.FocusedColumn = .clParameter
+                                         .tvw_Params.ShowEditor()
+                                         Dim Editor = CType(.tvw_Params.ActiveEditor, ComboBox)
+                                         Editor.SelectedIndex = Editor.FindStringExact("Enthalpy Static")
+                                         .tvw_Params.CloseEditor()
+                                         .tvw_Params.FocusedColumn = .clUnits
+                                         .tvw_Params.ShowEditor()
+                                         Editor = CType(.tvw_Params.ActiveEditor, ComboBox)
+                                         Editor.SelectedIndex = Editor.FindStringExact("kJ/kg")
+                                         .tvw_Params.CloseEditor()
+                                     End With
+                                     FORMGraphData.chklst_ProfilePipes.SetItemChecked(0, True)
+                                     FORMGraphData.btn_Apply.PerformClick()
+                                 End Sub, Nothing)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Dim Profile = FORMGraph.GetGraphs().Single().GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series).Single()
+        Dim Inlet = Profile.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).First(Function(P) P.NumericalArgument = 0)
+        Assert.That(Inlet.Values(0), [Is].EqualTo(PipeOutput(AFTAPIParameters.APIParamPipeOutput.EnthalpyStaticInlet, "kJ/kg")).Within(0.5).Percent)
+    End Sub
+
 End Class
