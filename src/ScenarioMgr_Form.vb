@@ -459,6 +459,8 @@ Friend Class ScenarioMgr_Form
 
         'just go ahead and set it and process any errors as they come up
         NewIndex = ScenarioMgr.RenameScenario(ScenarioIndex, NewName, True)
+        ' A refused rename (nonzero result) changes nothing.
+        If NewIndex <> 0 Then Exit Sub
         ' Renaming keeps the index; the new FullPath is read back from it. The workspace path
         ' follows when the renamed scenario was the workspace one.
         mvarCurrentScenarioPath = ScenarioMgr.Scenario(ScenarioIndex).FullPath
