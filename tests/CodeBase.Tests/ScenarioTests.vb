@@ -105,4 +105,24 @@ Public Class ScenarioTests
         Assert.That(ScenarioMgr.Scenario(1).FullPath, [Is].EqualTo(BasePath))
     End Sub
 
+    ' Renaming a scenario in the scenario manager (its menu's Rename) to the name it has is refused and changes
+    ' nothing: the saved model stays saved, its output kept.
+    <Test>
+    Public Sub RefusedRenameInScenarioManagerKeepsTheModelSaved()
+        PipeEditTests.BuildOnePipeModel()
+        InScenarioManager(Sub(M)
+                              M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0)
+                              AnswerNested(Sub() M.BTN_NewScenario.PerformClick())
+                              M.BTN_Close.PerformClick()
+                          End Sub, "child made")
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        InScenarioManager(Sub(M)
+                              M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0).Nodes(0)
+                              AnswerNested(Sub() GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(M.cmOtherActions, {New ToolStripItemClickedEventArgs(M.mRename)}))
+                              M.BTN_Close.PerformClick()
+                          End Sub, "child renamed to its own name")
+        Assert.That(ScenarioMgr.Scenario(ScenarioMgr.GetScenarioIndex(ScenarioMgr.Scenario(1).FullPath & ScenarioMgr.ScenarioPathSeparator & "Child")).Name, [Is].EqualTo("Child"))
+        Assert.That(ModelSavedFlag, [Is].EqualTo(ModelSaveFlagEnum.modelIsSaved))
+    End Sub
+
 End Class
