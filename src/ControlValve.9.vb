@@ -184,6 +184,7 @@ Partial Friend Class ControlValve
                                 If TransientEventSimpleList.Item(eventname).Data.EventOperator = operatorEnum.operatorEqualTo Then
                                     JctPropertiesOK = False
                                     mvarPropDefStatus(mvarNumPropDefs) = 0
+                                    Exit For
                                 Else
                                     mvarPropDefStatus(mvarNumPropDefs) = 1
                                 End If
@@ -205,6 +206,7 @@ Partial Friend Class ControlValve
                                 If TransientEventSimpleList.Item(eventname).Data.EventOperator = operatorEnum.operatorEqualTo Then
                                     JctPropertiesOK = False
                                     mvarPropDefStatus(mvarNumPropDefs) = 0
+                                    Exit For
                                 Else
                                     mvarPropDefStatus(mvarNumPropDefs) = 1
                                 End If
