@@ -547,12 +547,12 @@ Partial Friend Class HeatExchanger
                 If TransientEventMod.TransientEventMultiConditionList.ContainsKey("M" & Format(EventOperator(0), "000")) Then
                     multicondition = TransientEventMod.TransientEventMultiConditionList("M" & Format(EventOperator(0), "000"))
                     For Each eventname As String In multicondition.Events
-                        ' Any member event using operatorEqualTo clears JctPropertiesOK. The slot
-                        ' status is rewritten for each member, so it ends with the last member's
-                        ' result.
+                        ' Any member event using operatorEqualTo clears JctPropertiesOK and marks
+                        ' the slot status, and the check ends there.
                         If TransientEventMod.TransientEventSimpleList(eventname).Data.EventOperator = GlobalDeclarations.operatorEnum.operatorEqualTo Then
                             JctPropertiesOK = False
                             mvarPropDefStatus(mvarNumPropDefs) = ReturnCodeEnum.PropDefNotOK
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = ReturnCodeEnum.PropDefOK
                         End If
@@ -574,6 +574,7 @@ Partial Friend Class HeatExchanger
                         If TransientEventMod.TransientEventSimpleList(eventname).Data.EventOperator = GlobalDeclarations.operatorEnum.operatorEqualTo Then
                             JctPropertiesOK = False
                             mvarPropDefStatus(mvarNumPropDefs) = ReturnCodeEnum.PropDefNotOK
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = ReturnCodeEnum.PropDefOK
                         End If
