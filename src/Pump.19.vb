@@ -449,6 +449,7 @@ Partial Friend Class Pump
                                     If TransientEventSimpleList(a).Data.EventOperator = operatorEnum.operatorEqualTo Then
                                         JctPropertiesOK = False
                                         mvarPropDefStatus(mvarNumPropDefs) = 0
+                                        Exit For
                                     Else
                                         mvarPropDefStatus(mvarNumPropDefs) = 1
                                     End If
@@ -469,6 +470,7 @@ Partial Friend Class Pump
                                     If TransientEventSimpleList(a).Data.EventOperator = operatorEnum.operatorEqualTo Then
                                         JctPropertiesOK = False
                                         mvarPropDefStatus(mvarNumPropDefs) = 0
+                                        Exit For
                                     Else
                                         mvarPropDefStatus(mvarNumPropDefs) = 1
                                     End If
