@@ -730,13 +730,13 @@ Partial Friend Class Spray
                 ' "M007"; a number with no entry leaves this entry's status unset.
                 If TransientEventMod.TransientEventMultiConditionList.ContainsKey("M" & Format(EventOperator(0), "000")) Then
                     With TransientEventMod.TransientEventMultiConditionList("M" & Format(EventOperator(0), "000"))
-                        ' Every member overwrites the status, so the entry shows the last member's
-                        ' result, while Result stays False once any member uses the equal-to
-                        ' operator.
+                        ' The first member that uses the equal-to operator sets Result to False,
+                        ' marks the entry's status and ends the check.
                         For Each Evnt In .Events
                             If TransientEventSimpleList(Evnt).Data.EventOperator = GlobalDeclarations.operatorEnum.operatorEqualTo Then
                                 Result = False
                                 mvarPropDefStatus(mvarNumPropDefs) = 0
+                                Exit For
                             Else
                                 mvarPropDefStatus(mvarNumPropDefs) = 1
                             End If
@@ -758,6 +758,7 @@ Partial Friend Class Spray
                             If TransientEventSimpleList(Evnt).Data.EventOperator = GlobalDeclarations.operatorEnum.operatorEqualTo Then
                                 Result = False
                                 mvarPropDefStatus(mvarNumPropDefs) = 0
+                                Exit For
                             Else
                                 mvarPropDefStatus(mvarNumPropDefs) = 1
                             End If
