@@ -296,6 +296,7 @@ Partial Friend Class Tank
                             If TransientEventMod.TransientEventSimpleList(indicatorString).Data.EventOperator = operatorEnum.operatorEqualTo Then
                                 PropertiesOK = False
                                 mvarPropDefStatus(mvarNumPropDefs) = 0  ' CompNotDefined
+                                Exit For
                             Else
                                 mvarPropDefStatus(mvarNumPropDefs) = 1  ' CompDefined
                             End If
@@ -314,6 +315,7 @@ Partial Friend Class Tank
                             If TransientEventMod.TransientEventSimpleList(indicatorString).Data.EventOperator = operatorEnum.operatorEqualTo Then
                                 PropertiesOK = False
                                 mvarPropDefStatus(mvarNumPropDefs) = 0  ' CompNotDefined
+                                Exit For
                             Else
                                 mvarPropDefStatus(mvarNumPropDefs) = 1  ' CompDefined
                             End If
