@@ -2324,6 +2324,7 @@ Friend Class ThreeWayValve
                         If TransientEventSimpleList(et).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             ReturnValue = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
@@ -2342,6 +2343,7 @@ Friend Class ThreeWayValve
                         If TransientEventSimpleList(et).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             ReturnValue = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
