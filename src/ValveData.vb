@@ -341,10 +341,11 @@ Partial Friend Class Valve
                     For Each CurrentKey As String In TempMulti.Events
                         TempSimple = TransientEventMod.TransientEventSimpleList(CurrentKey)
                         ' A multi-condition may not contain a simple event that uses equal-to.
-                        ' Each event in the list overwrites the same status slot.
+                        ' The first such event marks the status slot and ends the check.
                         If TempSimple.Data.EventOperator = GlobalDeclarations.operatorEnum.operatorEqualTo Then
                             ControlData = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
@@ -364,6 +365,7 @@ Partial Friend Class Valve
                         If TempSimple.Data.EventOperator = GlobalDeclarations.operatorEnum.operatorEqualTo Then
                             ControlData = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
