@@ -47,7 +47,7 @@ Partial Friend Class AssignedFlow_Form
         ' The first bound requires the value to be 0 or greater.
         ValidateInput(TXT_Loss, New List(Of Func(Of String)) From {Function() ValidateNumericInput(TXT_Loss), Function() ValidateParameterMagnitude(TXT_Loss, "Loss factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)}, tt)
 
-        ValidateInput(TXT_DesignFactorJct, New List(Of Func(Of String)) From {Function() ValidateNumericInput(TXT_DesignFactorJct), Function() ValidateParameterMagnitude(TXT_DesignFactorJct, "Loss factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)}, tt)
+        ValidateInput(TXT_DesignFactorJct, New List(Of Func(Of String)) From {Function() ValidateNumericInput(TXT_DesignFactorJct), Function() ValidateParameterMagnitude(TXT_DesignFactorJct, "Loss factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum)}, tt)
 
     End Sub
 
