@@ -80,4 +80,48 @@ Public Class AnalysisSetupTests
         End Try
     End Sub
 
+    ' Shows a section of the open Analysis Setup window by a click on its header.
+    Private Shared Sub ClickSection(ByVal F As Form, ByVal Header As String)
+        Dim L As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(X) X.Text.Trim() = Header)
+        GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(L, {EventArgs.Empty})
+    End Sub
+
+    ' A click on the section already shown leaves the status refresh running.
+    <Test>
+    Public Sub StatusRefreshRunsAfterClickOnShownSection()
+        StartBehindLicenceCheck()
+        Dim Running As Boolean = False
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_SolutionControl.PerformClick(),
+            Function(F As Form)
+                If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                ClickSection(F, CType(CType(F, AnalysisSetup_Form).AccordionControl.Tag, DevExpress.XtraBars.Navigation.AccordionControlElement).Text.Trim())
+                Running = CType(F, AnalysisSetup_Form).TIM_RefreshStatus.Enabled
+                CType(F.Controls.Find("BTN_Cancel", True)(0), Button).PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Running, [Is].True)
+    End Sub
+
+    ' A change of the filling gas molecular weight alone makes the cavitation section differ.
+    <Test>
+    Public Sub FillingGasChangeMakesCavitationSectionDiffer()
+        StartBehindLicenceCheck()
+        Dim Before As New AnalysisSetup.TransientData
+        Dim After As New AnalysisSetup.TransientData
+        After.bhk.FillingGasMolecularWeight = Before.bhk.FillingGasMolecularWeight + 1
+        Assert.That(After.IsEquivalentTo(Before, AnalysisSetup.Section.Cavitation), [Is].False)
+    End Sub
+
+    ' Two setups without project fluids have the same viscosity model section.
+    <Test>
+    Public Sub SetupsWithoutProjectFluidsHaveSameViscosityModel()
+        StartBehindLicenceCheck()
+        Dim Before As New AnalysisSetup.FluidPropertiesData
+        Dim After As New AnalysisSetup.FluidPropertiesData
+        Before.LocalFluidData.NumberOfProjectFluids = 0
+        After.LocalFluidData.NumberOfProjectFluids = 0
+        Assert.That(After.IsEquivalentTo(Before, AnalysisSetup.Section.ViscosityModel), [Is].True)
+    End Sub
+
 End Class
