@@ -138,4 +138,38 @@ Public Class WorkspacePanelTests
         Assert.That(JctObj(JctTagRegister.GetObjIndexFromTag(2)).Selected, [Is].True)
     End Sub
 
+    ' An annotation box anchored to a junction has its right edge beside the junction.
+    <Test>
+    Public Sub JunctionAnchoredAnnotationRightEdgeFollowsJunction()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        Dim A As Annotation = New AnnotationMgr_Cls().CreateNew(New AFTView_Annotation)
+        A.AnchorType = Annotation.AnnotationAnchorTypeEnum.Pipe ' resolved against junctions
+        A.AnchorObjectTag = 1
+        A.X1 = 10 : A.X2 = 60 : A.Y1 = 5 : A.Y2 = 25
+        Assert.That(A.TrueX2, [Is].EqualTo(60 + JctObj(JctIndexFromTag(1)).CenterX).Within(1))
+        Assert.That(A.TrueY2, [Is].EqualTo(25 + JctObj(JctIndexFromTag(1)).CenterY).Within(1))
+    End Sub
+
+    ' An annotation box partly left of and above the workspace origin is moved in whole, its
+    ' size kept.
+    <Test>
+    Public Sub AnnotationMovedIntoWorkspaceKeepsItsSize()
+        StartBehindLicenceCheck()
+        Dim A As Annotation = New AnnotationMgr_Cls().CreateNew(New AFTView_Annotation)
+        A.X1 = -30 : A.X2 = 70 : A.Y1 = -20 : A.Y2 = 30
+        A.CheckLocationProblems(1)
+        Assert.That({A.X1, A.X2, A.Y1, A.Y2}, [Is].EqualTo({0.0F, 100.0F, 0.0F, 50.0F}))
+    End Sub
+
+    ' Once all annotations are cleared, looking one up finds none.
+    <Test>
+    Public Sub AnnotationLookupAfterClearFindsNone()
+        StartBehindLicenceCheck()
+        Dim Mgr As New AnnotationMgr_Cls
+        Dim A As Annotation = Mgr.CreateNew(New AFTView_Annotation)
+        Mgr.ClearAllAnnotations()
+        Assert.That(Mgr.GetAnnotationIndex(A.GoAnnotation), [Is].EqualTo(0))
+    End Sub
+
 End Class
