@@ -339,7 +339,7 @@ Friend Class Orifice
         JctLabel = "Unspecified"
         With GEGrid
             'replace 'inlet elevation' with 'elevation'
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 ' An orifice has a single elevation. The inlet row is renamed and the outlet row
                 ' is removed.
                 If .Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
