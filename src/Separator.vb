@@ -495,7 +495,7 @@ Friend Class Separator
         UnitsString = "Unspecified"
 
         With GEGrid
-            For Row = 0 To .Rows - 1
+            For Row = .Rows - 1 To 0 Step -1
 
                 ' A separator shows a single elevation: the inlet row is relabeled and the outlet
                 ' row is removed.
