@@ -348,12 +348,12 @@ Partial Friend Class Orifice_Form
                 RawDataManager.RemoveRawDataReference(.RawDataFileName, .Number, ScenarioMgr.CurrentNumber)
             End If
 
+            ' An image size change needs a redraw only when the junction is selected.
+            If (FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize) And JctObj(CurrentJctIndex).Selected Then GraphicsChange = True
+
             Call .CopyMeFrom(FormJctObj, 2)
 
         End With
-
-        ' An image size change needs a redraw only when the junction is selected.
-        If (FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize) And JctObj(CurrentJctIndex).Selected Then GraphicsChange = True
 
         If FormUsage = specwinUsageEnum.specwinUsageNormal Or FormUsage = specwinUsageEnum.specwinUsageNormalNoJump Then
             Call DoFinalJctSpecXfer(Me, CurrentJctIndex)
