@@ -379,6 +379,8 @@ Partial Friend Class HeatExchanger_Form
                 End If
             End If
 
+            If ((FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize) And JctObj(CurrentJctIndex).Selected) Then GraphicsChange = True
+
             With JctObj(CurrentJctIndex)
                 PrevRawDataFile = .RawDataFileName
 
@@ -418,8 +420,6 @@ Partial Friend Class HeatExchanger_Form
 
                 .CopyMeFrom(FormJctObj, 2)
             End With
-
-            If ((FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize) And JctObj(CurrentJctIndex).Selected) Then GraphicsChange = True
 
             If (FormUsage = specwinUsageEnum.specwinUsageNormal) Or (FormUsage = specwinUsageEnum.specwinUsageNormalNoJump) Then DoFinalJctSpecXfer(Me, CurrentJctIndex)       'do final stuff that's consistent for all junctions
 
