@@ -53,7 +53,8 @@ Partial Friend Class DBCreate_Cost_Form
         response = ShowMessage(GridTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button2)
 
         If response = DialogResult.Yes Then
-            For i = StartCol To EndCol
+            ' From the right, so deleting a column does not shift the ones still to be read.
+            For i = EndCol To StartCol Step -1
                 MatName = Grid1.Item(3, i)
                 JctTypeName = Grid1.Item(4, i)
                 CostPerName = Grid1.Item(5, i)
