@@ -290,6 +290,40 @@ Public Class EnumNumbersTests
         Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnOutput), [Is].EqualTo("Shown"))
     End Sub
 
+    ' The Model Data grid's check valve row gives each header column one cell (CheckValve.4.vb,
+    ' FillJctTypeMDGrid, under the columns of CheckValve.6.vb, LoadJctTypeMDHeader): the swing
+    ' check group (139) with its angles set or unset, and the same group for a valve of another
+    ' model.
+    <Test>
+    Public Sub CheckValveModelDataRowFillsEachHeaderColumn()
+        StartBehindLicenceCheck()
+        Dim Index = BuildTwoPipeModel(JunctionTypeEnum.CHECK_VALVE)
+        Dim Valve = JctObj(Index).JCheckValve
+        Dim Grid As New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Grid.Rows = 1
+        Grid.Cols = 60
+        Grid.Row = 0
+        Dim Columns As Integer = 0
+        Valve.LoadJctTypeMDHeader(Grid, Columns, 139)
+        Assert.That(Columns, [Is].EqualTo(25))
+        Dim Cells = Function() As Integer
+                        Dim Row As New Text.StringBuilder
+                        Valve.FillJctTypeMDGrid(JctObj(Index), 139, Row)
+                        Return Row.ToString().Count(Function(C) C = vbTab)
+                    End Function
+        Valve.ValveInertiaModel = CheckValve.checkvalveInertiaType.SwingCheck
+        Valve.LeverAngle = 30
+        Valve.ThetaMin = 5
+        Valve.ThetaMax = 80
+        Assert.That(Cells(), [Is].EqualTo(Columns), "swing check, angles set")
+        Valve.LeverAngle = -999
+        Valve.ThetaMin = -1
+        Valve.ThetaMax = -1
+        Assert.That(Cells(), [Is].EqualTo(Columns), "swing check, angles unset")
+        Valve.ValveInertiaModel = CheckValve.checkvalveInertiaType.Traditional
+        Assert.That(Cells(), [Is].EqualTo(Columns), "traditional")
+    End Sub
+
     ' A pipe's geometry code picks how its sizes give its flow diameter (IDChange): a non-cylindrical
     ' pipe (2) of 2 sq. ft flow area and 6 ft wetted perimeter has the hydraulic diameter 4A/P.
     <Test>
