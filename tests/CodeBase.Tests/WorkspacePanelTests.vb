@@ -43,6 +43,29 @@ Public Class WorkspacePanelTests
         Assert.That(ListUndefinedPipes(), [Is].EqualTo({"3", "4"}))
     End Sub
 
+    ' A check valve whose displaced fluid mass is given by the user lists each of its properties by
+    ' name (CheckValve.9.vb, JctPropertiesOK), no nameless line among them: a swing check valve and a
+    ' translating disk valve.
+    <Test>
+    Public Sub CheckValvePropertiesAreEachNamed()
+        ModelWithJunction(JunctionTypeEnum.CHECK_VALVE, "90")
+        Dim Jct = JctObj(JctTagRegister.GetObjIndexFromTag(2))
+        For Each Model In {CheckValve.checkvalveInertiaType.SwingCheck, CheckValve.checkvalveInertiaType.TranslatingDisk}
+            Jct.JCheckValve.ValveInertiaModel = Model
+            Jct.JCheckValve.FluidMassType = GlobalDeclarations.checkvalveFluidMassType.User
+            Jct.IsJctDefined(False)
+            Dim Names As New List(Of String)
+            Dim LineNum As Integer = 0
+            Dim Line As String = ""
+            Do
+                Jct.GetPropertyDefinedString(LineNum, 2, True, Line)
+                If LineNum > 0 Then Names.Add(Line)
+            Loop While LineNum > 0 AndAlso Names.Count < 100
+            Assert.That(Names, Does.Contain("Mass of Displaced Fluid"), Model.ToString())
+            Assert.That(Names.Where(Function(N) String.IsNullOrWhiteSpace(N)), [Is].Empty, Model.ToString())
+        Next
+    End Sub
+
     ' Issue 46: clicking the layer tree's "Standard" heading row, and File > New with "Layer 1"
     ' focused, raise nothing, and New leaves "Layer 1" under the heading.
     <Test>
