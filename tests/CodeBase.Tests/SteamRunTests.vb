@@ -78,4 +78,40 @@ Public Class SteamRunTests
         Assert.That(Pipe(AFTAPIParameters.APIParamPipeOutput.TemperatureSuperheatOutlet, "deg. F"), [Is].EqualTo(OutletTemperature - Saturation).Within(0.5))
     End Sub
 
+    ''' <summary>One property of the ASME '97 routine, from two known ones in psia, deg. R, Btu/lbm or kJ/kg-K.</summary>
+    Private Function Steam(ByVal Type1 As Integer, ByVal Value1 As Double, ByVal Units1 As String, ByVal Type2 As Integer, ByVal Value2 As Double, ByVal Units2 As String, ByVal Wanted As Integer) As Double
+        Dim Types() As Integer = {0, Wanted}
+        Dim Values(1) As Double
+        Dim ErrorCode As Integer
+        ASME97Steam_Mod.CalcASME97Props(Type1, Value1, Units1, Type2, Value2, Units2, 1, Types, Values, Fluid_Mod.allowphaseEnum.allowphaseAny, ErrorCode)
+        Assert.That(ErrorCode, [Is].EqualTo(0))
+        Return Values(1)
+    End Function
+
+    ' IAPWS-IF97 check value for region 5: at 0.5 MPa (72.51885 psia) and 1500 K (2700 deg. R) the
+    ' specific volume is 1.38455354 m3/kg (returned in m3/kg).
+    <Test>
+    Public Sub Region5VolumeMatchesTheStandard()
+        NewSteamModel()
+        Assert.That(Steam(1, 72.51885, "psia", 2, 2700, "deg. R", 5), [Is].EqualTo(1.38455354).Within(0.01).Percent)
+    End Sub
+
+    ' The same region 5 state from its entropy, 9.65408431 kJ/kg-K at 0.5 MPa: 1500 K, returned as
+    ' 2700 deg. R.
+    <Test>
+    Public Sub Region5TemperatureFromEntropyMatchesTheStandard()
+        NewSteamModel()
+        Assert.That(Steam(1, 72.51885, "psia", 6, 9.65408431, "kJ/kg-K", 2), [Is].EqualTo(2700).Within(0.1).Percent)
+    End Sub
+
+    ' Saturated vapour of 1160 Btu/lbm (2698 kJ/kg, above the 2500.9 kJ/kg of the coldest saturated
+    ' vapour, so two saturation temperatures have it): the state found has that enthalpy again.
+    <Test>
+    Public Sub SaturatedVapourFromEnthalpyHasThatEnthalpy()
+        NewSteamModel()
+        Dim T = Steam(3, 1160, "Btu/lbm", 10, 1, "", 2)
+        Assert.That(T, [Is].GreaterThan(491.67))
+        Assert.That(Steam(2, T, "deg. R", 10, 1, "", 3), [Is].EqualTo(1160).Within(0.1).Percent)
+    End Sub
+
 End Class
