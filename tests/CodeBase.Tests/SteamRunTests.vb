@@ -114,4 +114,14 @@ Public Class SteamRunTests
         Assert.That(Steam(2, T, "deg. R", 10, 1, "", 3), [Is].EqualTo(1160).Within(0.1).Percent)
     End Sub
 
+    ' Half vapour by mass at 640 K (1152 deg. R), where both phases lie in region 3: each kilogram
+    ' fills half a kilogram of saturated liquid and half of saturated vapour, so the volumes add.
+    <Test>
+    Public Sub NearCriticalMixtureDensityAddsTheVolumes()
+        NewSteamModel()
+        Dim Liquid = Steam(2, 1152, "deg. R", 9, 0, "", 4)
+        Dim Vapour = Steam(2, 1152, "deg. R", 10, 1, "", 4)
+        Assert.That(Steam(2, 1152, "deg. R", 8, 0.5, "Decimal", 4), [Is].EqualTo(2 / (1 / Liquid + 1 / Vapour)).Within(0.5).Percent)
+    End Sub
+
 End Class
