@@ -124,4 +124,39 @@ Public Class AnalysisSetupTests
         Assert.That(After.IsEquivalentTo(Before, AnalysisSetup.Section.ViscosityModel), [Is].True)
     End Sub
 
+    ' The Thermal Link section shows only the on/off choice (links are defined elsewhere): OK there
+    ' keeps the model's links and its heat rate tolerance.
+    <Test>
+    Public Sub ThermalLinksKeptOnOK()
+        StartBehindLicenceCheck()
+        Dim Manager = SolutionUtilitiesData.HeatExchangerLinkManager
+        Try
+            Dim Link = Manager.AddLink()
+            Manager(Link).LinkID = Manager.GetLinkIDToUse()
+            Manager(Link).FathomJctTag = 3
+            Manager(Link).ArrowJctTag = 4
+            Manager.RelativeHeatRateTolerance = 0.05
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_SolutionControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    ' Its header shows once the Solution Utilities group is opened.
+                    Dim Click = Sub(Text As String) GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.Trim().EndsWith(Text)), {EventArgs.Empty})
+                    Click("Solution Utilities")
+                    Click("Thermal Link")
+                    Assert.That(F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_ThermalLinkUC)().Count(), [Is].EqualTo(1))
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Dim Kept = SolutionUtilitiesData.HeatExchangerLinkManager
+            Assert.That(Kept.NumberofLinks, [Is].EqualTo(1))
+            Assert.That(Kept(1).FathomJctTag, [Is].EqualTo(3))
+            Assert.That(Kept(1).ArrowJctTag, [Is].EqualTo(4))
+            Assert.That(Kept.RelativeHeatRateTolerance, [Is].EqualTo(0.05F))
+        Finally
+            SolutionUtilitiesData.HeatExchangerLinkManager = New HeatExchangerLinkManager_Cls()
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        End Try
+    End Sub
+
 End Class
