@@ -109,6 +109,7 @@ Partial Friend Class Bend_Form
         End If
 
 
+        CostForm.Dispose()
     End Sub
     Private Sub TXT_Notes_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Notes.Leave
         Call CheckNotesOnTab(TAB_Notes, TXT_Notes.Text)
@@ -208,6 +209,7 @@ Partial Friend Class Bend_Form
             End If
         End If
 
+        Form.Dispose()
     End Sub
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
         If EXE_MODE Then On Error Resume Next

@@ -70,6 +70,7 @@ Partial Friend Class Screen_Form
 					
 					JumpToPipeIndex = 0
 					JumpToJctIndex = 0
+					FindWkspcObjectsForm.Dispose()
 					Exit Sub
 					
 				Else 'different junction type so close, saving jump information
@@ -92,6 +93,7 @@ Partial Friend Class Screen_Form
 				Me.Close()
 			End If
 		End If
+		FindWkspcObjectsForm.Dispose()
 	End Sub
 	
 	Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
@@ -382,7 +384,7 @@ Partial Friend Class Screen_Form
 		CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", ErrFlag, True)
 		CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ErrFlag, True, "")
 		
-		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
+		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")
 		
 		If TXT_FlowArea.Enabled Then
 			CheckParameterMagnitude(TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False, True, "")

@@ -1066,7 +1066,7 @@ Friend Class ThreeWayValve
                         PrevLineNumber = Localindex
                         Exit For
                     End If
-                ElseIf Localindex = mvarNumPropDefs Then
+                ElseIf Localindex = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
@@ -2127,7 +2127,7 @@ Friend Class ThreeWayValve
                                     TempString = TempString & " outlet"
                                 End If
                                 TempString = TempString & vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(ValveIndex))
-                                If mvarEventSecondLocation(ValveIndex) = 0 Then
+                                If mvarEventSecondLocation(ValveIndex) = 1 Then
                                     TempString = TempString & " inlet"
                                 Else
                                     TempString = TempString & " outlet"
@@ -2324,6 +2324,7 @@ Friend Class ThreeWayValve
                         If TransientEventSimpleList(et).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             ReturnValue = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If
@@ -2342,6 +2343,7 @@ Friend Class ThreeWayValve
                         If TransientEventSimpleList(et).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             ReturnValue = False
                             mvarPropDefStatus(mvarNumPropDefs) = 0
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = 1
                         End If

@@ -43,6 +43,29 @@ Public Class WorkspacePanelTests
         Assert.That(ListUndefinedPipes(), [Is].EqualTo({"3", "4"}))
     End Sub
 
+    ' A check valve whose displaced fluid mass is given by the user lists each of its properties by
+    ' name (CheckValve.9.vb, JctPropertiesOK), no nameless line among them: a swing check valve and a
+    ' translating disk valve.
+    <Test>
+    Public Sub CheckValvePropertiesAreEachNamed()
+        ModelWithJunction(JunctionTypeEnum.CHECK_VALVE, "90")
+        Dim Jct = JctObj(JctTagRegister.GetObjIndexFromTag(2))
+        For Each Model In {CheckValve.checkvalveInertiaType.SwingCheck, CheckValve.checkvalveInertiaType.TranslatingDisk}
+            Jct.JCheckValve.ValveInertiaModel = Model
+            Jct.JCheckValve.FluidMassType = GlobalDeclarations.checkvalveFluidMassType.User
+            Jct.IsJctDefined(False)
+            Dim Names As New List(Of String)
+            Dim LineNum As Integer = 0
+            Dim Line As String = ""
+            Do
+                Jct.GetPropertyDefinedString(LineNum, 2, True, Line)
+                If LineNum > 0 Then Names.Add(Line)
+            Loop While LineNum > 0 AndAlso Names.Count < 100
+            Assert.That(Names, Does.Contain("Mass of Displaced Fluid"), Model.ToString())
+            Assert.That(Names.Where(Function(N) String.IsNullOrWhiteSpace(N)), [Is].Empty, Model.ToString())
+        Next
+    End Sub
+
     ' Issue 46: clicking the layer tree's "Standard" heading row, and File > New with "Layer 1"
     ' focused, raise nothing, and New leaves "Layer 1" under the heading.
     <Test>
@@ -121,6 +144,55 @@ Public Class WorkspacePanelTests
         Dim Profile = ShowProfile("Pressure Static", False).Series.Cast(Of DevExpress.XtraCharts.Series).Single().Points.Cast(Of DevExpress.XtraCharts.SeriesPoint)
         Assert.That(Profile.First().Values(0), [Is].EqualTo(99.81).Within(0.5).Percent)
         Assert.That(Profile.Last().Values(0), [Is].EqualTo(89.79).Within(0.5).Percent)
+    End Sub
+
+    ' Cycling the bookmarks forward, before any was visited, passes over a bookmark whose junction
+    ' is gone and selects the next one (the cycle stopped at the first).
+    <Test>
+    Public Sub NextBookmarkPassesOverDeletedJunction()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        Dim Marks As New Bookmark
+        Marks.AddBookmark(9, ObjTypeEnum.JctTag)
+        Marks.AddBookmark(2, ObjTypeEnum.JctTag)
+        Assert.That(JctObj(JctTagRegister.GetObjIndexFromTag(2)).Selected, [Is].False)
+        Marks.CycleBookmark(1)
+        Assert.That(JctObj(JctTagRegister.GetObjIndexFromTag(2)).Selected, [Is].True)
+    End Sub
+
+    ' An annotation box anchored to a junction has its right edge beside the junction.
+    <Test>
+    Public Sub JunctionAnchoredAnnotationRightEdgeFollowsJunction()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        Dim A As Annotation = New AnnotationMgr_Cls().CreateNew(New AFTView_Annotation)
+        A.AnchorType = Annotation.AnnotationAnchorTypeEnum.Pipe ' resolved against junctions
+        A.AnchorObjectTag = 1
+        A.X1 = 10 : A.X2 = 60 : A.Y1 = 5 : A.Y2 = 25
+        Assert.That(A.TrueX2, [Is].EqualTo(60 + JctObj(JctIndexFromTag(1)).CenterX).Within(1))
+        Assert.That(A.TrueY2, [Is].EqualTo(25 + JctObj(JctIndexFromTag(1)).CenterY).Within(1))
+    End Sub
+
+    ' An annotation box partly left of and above the workspace origin is moved in whole, its
+    ' size kept.
+    <Test>
+    Public Sub AnnotationMovedIntoWorkspaceKeepsItsSize()
+        StartBehindLicenceCheck()
+        Dim A As Annotation = New AnnotationMgr_Cls().CreateNew(New AFTView_Annotation)
+        A.X1 = -30 : A.X2 = 70 : A.Y1 = -20 : A.Y2 = 30
+        A.CheckLocationProblems(1)
+        Assert.That({A.X1, A.X2, A.Y1, A.Y2}, [Is].EqualTo({0.0F, 100.0F, 0.0F, 50.0F}))
+    End Sub
+
+    ' Once all annotations are cleared, looking one up finds none.
+    <Test>
+    Public Sub AnnotationLookupAfterClearFindsNone()
+        StartBehindLicenceCheck()
+        Dim Mgr As New AnnotationMgr_Cls
+        Dim A As Annotation = Mgr.CreateNew(New AFTView_Annotation)
+        Mgr.ClearAllAnnotations()
+        Assert.That(Mgr.GetAnnotationIndex(A.GoAnnotation), [Is].EqualTo(0))
     End Sub
 
 End Class
