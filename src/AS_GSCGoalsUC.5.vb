@@ -284,12 +284,7 @@ Err_Renamed:
                                     Loop
                                     .TextMatrix(Row, 4) = GetGSCGoalText(GoalType, GoalIndex)
                                     .Cell(CellPropertySettings.flexcpData, Row, 4, Row, 4) = "1"
-                                    Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, False)
-                                    If GoalUnitType >= 0 Then
-                                        .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
-                                    Else
-                                        .TextMatrix(Row, 7) = "None"
-                                    End If
+                                    .TextMatrix(Row, 7) = GoalUnitText(GoalType, GoalIndex, False)
                                     .Cell(CellPropertySettings.flexcpData, Row, 7, Row, 7) = "1"
                                     .TextMatrix(Row, 5) = GreaterConstant
                                     .Cell(CellPropertySettings.flexcpData, Row, 5, Row, 5) = "1"
@@ -349,13 +344,7 @@ Err_Renamed:
                             Loop
                             .TextMatrix(Row, 4) = GetGSCGoalText(GoalType, GoalIndex)
                             .Cell(CellPropertySettings.flexcpData, Row, 4, Row, 4) = "1"
-                            Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, IsDifferentialGoal(Row))
-                            ' A negative unit type means the goal has no unit, shown as "None".
-                            If GoalUnitType >= 0 Then
-                                .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
-                            Else
-                                .TextMatrix(Row, 7) = "None"
-                            End If
+                            .TextMatrix(Row, 7) = GoalUnitText(GoalType, GoalIndex, IsDifferentialGoal(Row))
                             If GetGSCGoalInOutType(GoalType, GoalIndex) = True Then
                                 .TextMatrix(Row, 9) = InletConstant
                                 .Cell(CellPropertySettings.flexcpData, Row, 9, Row, 9) = "1"
@@ -385,12 +374,7 @@ Err_Renamed:
                             Loop
                             .TextMatrix(Row, 4) = GetGSCGoalText(GoalType, GoalIndex)
                             .Cell(CellPropertySettings.flexcpData, Row, 4, Row, 4) = "1"
-                            Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, IsDifferentialGoal(Row))
-                            If GoalUnitType >= 0 Then
-                                .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
-                            Else
-                                .TextMatrix(Row, 7) = "None"
-                            End If
+                            .TextMatrix(Row, 7) = GoalUnitText(GoalType, GoalIndex, IsDifferentialGoal(Row))
                             If GetGSCGoalInOutType(GoalType, GoalIndex) = True Then
                                 .TextMatrix(Row, 9) = InletConstant
                                 .Cell(CellPropertySettings.flexcpData, Row, 9, Row, 9) = "1"
@@ -438,12 +422,7 @@ Err_Renamed:
                             .TextMatrix(Row, 4) = GetGSCGoalText(GoalType, GoalIndex)
                             .Cell(CellPropertySettings.flexcpData, Row, 4, Row, 4) = "1"
 
-                            Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, IsDifferentialGoal(Row))
-                            If GoalUnitType >= 0 Then
-                                .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
-                            Else
-                                .TextMatrix(Row, 7) = "None"
-                            End If
+                            .TextMatrix(Row, 7) = GoalUnitText(GoalType, GoalIndex, IsDifferentialGoal(Row))
                             If GetGSCGoalInOutType(GoalType, GoalIndex) = True Then
                                 .TextMatrix(Row, 9) = InletConstant
                                 .Cell(CellPropertySettings.flexcpData, Row, 9, Row, 9) = "1"
@@ -489,12 +468,7 @@ Err_Renamed:
                     ' The goal index is recovered from the chosen text, so the unit and inlet flag
                     ' follow the new parameter.
                     Dim GoalIndex As Integer = GetGSCGoalIndexFromText(GoalType, NewCellString)
-                    Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, IsDifferentialGoal(Row))
-                    If GoalUnitType >= 0 Then
-                        .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
-                    Else
-                        .TextMatrix(Row, 7) = "None"
-                    End If
+                    .TextMatrix(Row, 7) = GoalUnitText(GoalType, GoalIndex, IsDifferentialGoal(Row))
                     ' The inlet flag goes into column 11 only for differential goals; for other
                     ' goals the second-object flag stays NA.
                     If GetGSCGoalInOutType(GoalType, GoalIndex) = True Then
@@ -533,12 +507,7 @@ Err_Renamed:
 
                         'get new goal text for the new type
                         .TextMatrix(Row, 4) = GetGSCGoalText(GoalType, GoalIndex)
-                        Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, IsDifferentialGoal(Row))
-                        If GoalUnitType >= 0 Then
-                            .TextMatrix(Row, 7) = Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
-                        Else
-                            .TextMatrix(Row, 7) = "None"
-                        End If
+                        .TextMatrix(Row, 7) = GoalUnitText(GoalType, GoalIndex, IsDifferentialGoal(Row))
 
                     End If
 
@@ -555,5 +524,14 @@ Err_Renamed:
         e.Handled = True
     End Sub
 
+
+    ''' <summary>
+    ''' The goal's display unit, or "None" where its unit type is negative (the goal has no unit).
+    ''' </summary>
+    Private Function GoalUnitText(GoalType As Integer, GoalIndex As Integer, Differential As Boolean) As String
+        Dim GoalUnitType As Integer = GetGSCGoalUnitType(GoalType, GoalIndex, Differential)
+        If GoalUnitType < 0 Then Return "None"
+        Return Units_Mod.GetCustomDisplayUnit(GoalUnitType, ComponentData.ParameterData.PreferredUnits(GoalUnitType))
+    End Function
 
 End Class
