@@ -24,17 +24,22 @@ Public Class AFTTooltipHTML1
         Me.Hide()
         WebBrowser1.Size = New Size(1000, 1000)
     End Sub
+    ''' <summary>
+    ''' Waits up to 2 seconds for the blank page that Browser was sent to: it loads asynchronously.
+    ''' False where no document comes (no browser engine), and then nothing is shown.
+    ''' </summary>
+    Friend Shared Function DocumentArrived(Browser As WebBrowser) As Boolean
+        Dim WaitUntil As Date = Now.AddSeconds(2)
+        Do While Browser.Document Is Nothing AndAlso Now < WaitUntil
+            Application.DoEvents()
+        Loop
+        Return Browser.Document IsNot Nothing
+    End Function
     Public Overloads Sub ShowToolTipHTML(ByVal HTMLText As String, ByVal Loc As Point, Optional ByVal wdth As Integer = 300)
         ' Displays HTMLText at the screen point provided as Loc. 
         WebBrowser1.Size = New Size(wdth, 600)
         WebBrowser1.Navigate("about:blank")
-        ' The blank page loads asynchronously. Its document is awaited for up to 2 seconds; where
-        ' none comes (no browser engine), nothing is shown.
-        Dim WaitUntil As Date = Now.AddSeconds(2)
-        Do While WebBrowser1.Document Is Nothing AndAlso Now < WaitUntil
-            Application.DoEvents()
-        Loop
-        If WebBrowser1.Document Is Nothing Then Exit Sub
+        If Not AFTTooltipHTML1.DocumentArrived(WebBrowser1) Then Exit Sub
         WebBrowser1.Document.OpenNew(False)
         Dim ss As String = "<!DOCTYPE html><html lang=""en"" xmlns=""http://www.w3.org/1999/xhtml""><head><meta charset=""utf-8"" /><title></title></head><body style=""font-family: Verdana; font-size: 8pt; border-style: solid; border-width:1px; margin: 0px"" >" & HTMLText & "</body></html>"
         WebBrowser1.Document.Write(ss)

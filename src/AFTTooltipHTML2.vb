@@ -43,13 +43,7 @@ Public Class AFTTooltipHTML2
         ' measured height matches that width.
         WebBrowser1.Size = New Size(wdth, 600)
         WebBrowser1.Navigate("about:blank")
-        ' The blank page loads asynchronously. Its document is awaited for up to 2 seconds; where
-        ' none comes (no browser engine), nothing is shown.
-        Dim WaitUntil As Date = Now.AddSeconds(2)
-        Do While WebBrowser1.Document Is Nothing AndAlso Now < WaitUntil
-            Application.DoEvents()
-        Loop
-        If WebBrowser1.Document Is Nothing Then Exit Sub
+        If Not AFTTooltipHTML1.DocumentArrived(WebBrowser1) Then Exit Sub
         WebBrowser1.Document.OpenNew(False)
         Dim ss As String = "<!DOCTYPE html><html lang=""en"" xmlns=""http://www.w3.org/1999/xhtml""><head><meta charset=""utf-8"" /><title></title></head><body style=""font-family: Verdana; font-size: 8pt; border-style: solid; border-width:1px; margin: 0px"" >" & HTMLText & "</body></html>"
         WebBrowser1.Document.Write(ss)
