@@ -20,6 +20,9 @@ Public Class ImportExportTests
         mStartFolder = Environment.CurrentDirectory
         mFolder = Path.Combine(Path.GetTempPath(), "exchange-tests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(mFolder)
+        ' The file windows open in the current folder, and Mono's ends the program (a GDI+ error
+        ' painting its list) when that is the shared temp folder: they open in this one.
+        Environment.CurrentDirectory = mFolder
     End Sub
 
     <OneTimeTearDown>

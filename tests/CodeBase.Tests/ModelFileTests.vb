@@ -18,6 +18,8 @@ Public Class ModelFileTests
         ' One folder, kept: the file windows start in the last folder they showed, which must remain.
         mFolder = Path.Combine(Path.GetTempPath(), "modelfile-tests")
         Directory.CreateDirectory(mFolder)
+        ' The file windows open in the current folder (see ImportExportTests.MakeFolder).
+        Environment.CurrentDirectory = mFolder
     End Sub
 
     <TearDown>
