@@ -486,8 +486,8 @@ Partial Module ComponentData
 
         ''' <summary>
         ''' As with the sectioning copy, only the variable this is called on changes, because this
-        ''' is a Structure. The checkpoint settings are not assigned here, so the target keeps its
-        ''' own. A new field has to be added here to carry over between scenarios.
+        ''' is a Structure. The checkpoint settings are assigned here as well.
+        ''' A new field has to be added here to carry over between scenarios.
         ''' </summary>
         Friend Sub CopyMeFrom(ByVal OtherTransientControl As TransientControlStyle)
             Me.StartTime = OtherTransientControl.StartTime
@@ -541,6 +541,17 @@ Partial Module ComponentData
             Me.FillingATRTimeStepsPerBlock = OtherTransientControl.FillingATRTimeStepsPerBlock
             Me.FillingATRSuccessiveBlocksRequired = OtherTransientControl.FillingATRSuccessiveBlocksRequired
             Me.FillingATRHaltIfNoSteadyFound = OtherTransientControl.FillingATRHaltIfNoSteadyFound
+            Me.CheckpointWriteAtEndOfRun = OtherTransientControl.CheckpointWriteAtEndOfRun
+            Me.CheckpointOnErrorFileLimit = OtherTransientControl.CheckpointOnErrorFileLimit
+            Me.CheckpointCreateAtTimeOpt = OtherTransientControl.CheckpointCreateAtTimeOpt
+            Me.CheckpointSpecifiedTime = OtherTransientControl.CheckpointSpecifiedTime
+            Me.CheckpointSpecifiedTimeUnits = OtherTransientControl.CheckpointSpecifiedTimeUnits
+            Me.CheckpointCreateAtStepOpt = OtherTransientControl.CheckpointCreateAtStepOpt
+            Me.CheckpointSpecifiedStep = OtherTransientControl.CheckpointSpecifiedStep
+            Me.CheckpointCreateAtPeriodicStepOpt = OtherTransientControl.CheckpointCreateAtPeriodicStepOpt
+            Me.CheckpointSpecifiedStepInterval = OtherTransientControl.CheckpointSpecifiedStepInterval
+            Me.CheckpointCreateForFinalStepsOpt = OtherTransientControl.CheckpointCreateForFinalStepsOpt
+            Me.CheckpointSpecifiedFinalStepCount = OtherTransientControl.CheckpointSpecifiedFinalStepCount
 
         End Sub
 
