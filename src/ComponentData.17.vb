@@ -309,7 +309,8 @@ Partial Module ComponentData
             ClosedJctColor = OtherWorkspacePref.ClosedJctColor
             GridColor = OtherWorkspacePref.GridColor
             ' Font is a reference type, so both structures now point at the same Font object. The
-            ' Font created in Initialize is dropped.
+            ' Font created in Initialize is disposed.
+            If WkspFont IsNot OtherWorkspacePref.WkspFont Then WkspFont.Dispose()
             WkspFont = OtherWorkspacePref.WkspFont
             InflowSymbol = OtherWorkspacePref.InflowSymbol
             OutflowSymbol = OtherWorkspacePref.OutflowSymbol
@@ -594,6 +595,7 @@ Partial Module ComponentData
             Dim iFile As Integer
             iFile = FreeFile()
             FileOpen(iFile, INI_FileName, OpenMode.Input, , OpenShare.Shared)
+            Try
             Dim NumInputLines As Integer
             LoadHeadingData(iFile, DatabaseObj(1).GetDBSectionHeader(24, False), NumInputLines, False, False)
             ' An empty section falls back to the full application defaults, including the
@@ -601,7 +603,6 @@ Partial Module ComponentData
             If NumInputLines = 0 Then
                 'the file is empty; this will set the values to when the program started (original or last defaults).
                 LoadAppDefaults(False)
-                FileClose(iFile)
                 Exit Sub
             End If
             'Read each input line and assign the defaults to that GraphOptionsEnum.
@@ -622,7 +623,9 @@ Partial Module ComponentData
                     Selected(i).AddRange(intarray) 'transfer to the permanent/primary list
                 End If
             Next
-            FileClose(iFile)
+            Finally
+                FileClose(iFile)
+            End Try
         End Sub
         ''' <summary>
         ''' The insertion order here sets the positional order that CopyData, SaveUserDefaults and
