@@ -18,7 +18,7 @@ Partial Module ComponentData
 #Region "Excel Data Import Routines"
     ''' <summary>
     ''' Reads confirmed rows from the AFT Transfer sheet and applies them grouped by scenario. It
-    ''' then returns to the starting scenario, rechecks the changed pipes and shows a log. Columns:
+    ''' rechecks the changed pipes in their scenario, returns to the starting scenario and shows a log. Columns:
     ''' 2 confirm, 3 object type, 4 object ID, 5 parameter, 6 change code, 7 value, 8 scenario.
     ''' </summary>
     Friend Sub ReadExcelObjChanges()
@@ -175,6 +175,8 @@ Partial Module ComponentData
             NewSinglePrm = 0
             NewStringPrm = ""
             ScenarioName = ""
+            ObjID = 0
+            ChangeScenarioIndex = 0
             ' Column 2 is the confirm column. A blank confirm cell skips the row without logging
             ' it. Any text other than N or NO confirms it, so "0" or "False" still confirms.
             CellStr = GetCellTextFromWorksheet(xlSheet, LastRowUsed, 2)
@@ -216,6 +218,7 @@ Partial Module ComponentData
                     ElseIf IsNumeric(CellStr) Then
                         'New code starting V11.00.1051 to support previous V11 file entries for Object Type
                         ObjType = CellStr
+                        IsJctParam = False
                     Else
                         ' IsJctParam is set for every text object type, Pipe included. When it is
                         ' set, the parameter and change code cells are read as names rather than
@@ -234,6 +237,7 @@ Partial Module ComponentData
                             ErrorFlag = ChangeObjErrorEnum.chngerrJctTypeInvalid
                             ErrorString = "Object Type in row = " & LastRowUsed.ToString & ", col = " &
                                 3.ToString & " is invalid: " & CellStr
+                            ObjType = objtypesEnum.objtypeBoth
                         End If
                     End If
                 End If
@@ -456,6 +460,7 @@ Partial Module ComponentData
                             End If
                         End If
 
+                        If ErrorFlag = ChangeObjErrorEnum.chngerrNone Then
                         Select Case ValueStart
                             Case 2
                                 'Test New Value
@@ -494,6 +499,7 @@ Partial Module ComponentData
                                 End If
                                 ChangeValueAsString = CellStr
                         End Select
+                        End If
 
                         'Test for ScenarioName
                         If ErrorFlag = ChangeObjErrorEnum.chngerrNone Then
@@ -541,24 +547,29 @@ Partial Module ComponentData
                         End If
                     End If
                 End If
+                ' A row in error is grouped under the blank name (index 0), so it is logged once.
+                If ErrorFlag <> ChangeObjErrorEnum.chngerrNone Then
+                    ScenarioName = ""
+                    ChangeScenarioIndex = 0
+                End If
 
                 'ExcelChangeLine Dimmed previously for efficiency
                 ExcelChangeLine.ErrorFlag = ErrorFlag
                 ExcelChangeLine.ExcelErrorString = ErrorString
                 ExcelChangeLine.RowNum = LastRowUsed
+                ExcelChangeLine.ObjType = ObjType
+                ExcelChangeLine.ObjID = ObjID
+                ExcelChangeLine.ScenarioIndex = ChangeScenarioIndex
 
                 'Call the code to do the change
                 'Even if we can't change it, we want to display it with an error message on the change log (done later)
                 If AcceptChange = True And ErrorFlag = ChangeObjErrorEnum.chngerrNone Then
-                    ExcelChangeLine.ObjType = ObjType
-                    ExcelChangeLine.ObjID = ObjID
                     ExcelChangeLine.PrameterID = PrmID
                     ExcelChangeLine.ChangeCode = ChngCode
                     ExcelChangeLine.NewSingleParam = NewSinglePrm
                     ExcelChangeLine.NewIntParam = NewIntPrm
                     ExcelChangeLine.NewStringParam = NewStringPrm
                     ExcelChangeLine.ScenarioPath = ScenarioName
-                    ExcelChangeLine.ScenarioIndex = ChangeScenarioIndex
                     ExcelChangeLine.ChangeValueAsString = ChangeValueAsString
                 End If
                 ExcelChangeLineList.Add(ExcelChangeLine)
@@ -631,6 +642,7 @@ Partial Module ComponentData
                 ' the next scenario. Edits in the loaded scenario are saved before CurrentPathName
                 ' is moved and the target is loaded.
                 If CurrentScenarioIndex <> ChangeScenarioIndex Then
+                    If PipeCount > 0 Then UpdateQueuedPipes(PipeScratch, PipeCount, ObjListCount, ErrorCount, ErrorChangeLine)
                     ScenarioMgr.UpdateCurrentScenario(True, True, False) 'Save changes in the current scenario before switching
                     CurrentScenarioIndex = ChangeScenarioIndex
                     FORMWorkspace.ClearLastView()
@@ -684,9 +696,9 @@ Partial Module ComponentData
                             'No ID change needed.
                         Case Else
                             ' Every other successful pipe change queues the pipe index for the
-                            ' material, size and type check that runs after the starting scenario
-                            ' is restored. PipeScratch is created only when the first pipe is
-                            ' queued.
+                            ' material, size and type check that runs before its scenario is
+                            ' saved and left, or at the end. PipeScratch is created only when the
+                            ' first pipe is queued.
                             PipeCount = PipeCount + 1
                             If PipeCount = 1 Then
                                 PipeScratch = New DynamicArray
@@ -749,6 +761,7 @@ Partial Module ComponentData
         If CurrentScenarioIndex <> BaseScenarioIndex Then
             ' The starting scenario is reloaded so the user ends where the import began. The last
             ' changed scenario is saved first so its edits are kept.
+            If PipeCount > 0 Then UpdateQueuedPipes(PipeScratch, PipeCount, ObjListCount, ErrorCount, ErrorChangeLine)
             ScenarioMgr.UpdateCurrentScenario(True, True, False) 'Save changes in the current scenario before switching
             CurrentScenarioIndex = BaseScenarioIndex 'restore the original scenario
             ScenarioName = ScenarioMgr.Scenario(CurrentScenarioIndex).FullPath
@@ -855,6 +868,44 @@ Partial Module ComponentData
         RefreshObjectStatus()
         System.Windows.Forms.Cursor.Current = Cursors.Default
         FORMMDI.displayStatus(GetTrimmedScenarioName(ScenarioMgr.CurrentPathName, "Scenario: "))
+    End Sub
+
+    ''' <summary>
+    ''' Checks and updates the queued pipes in the scenario now loaded, logs those whose material,
+    ''' size and type disagree, and empties the queue.
+    ''' </summary>
+    Private Sub UpdateQueuedPipes(ByRef PipeScratch As DynamicArray, ByRef PipeCount As Integer, ByRef ObjListCount As Integer,
+                                  ByRef ErrorCount As Integer, ByRef ErrorChangeLine() As String)
+        Dim ObjIndex As Integer
+        Dim IsErrMSTNoMat As Integer
+        Dim InconsistMSTName As String = ""
+        FORMMDI.displayStatus("Updating the Pipes That Have Changes.")
+        For Row As Integer = 1 To PipeCount
+            ObjIndex = PipeScratch(Row)
+            If ObjIndex > 0 Then
+                PipeObj(ObjIndex).ChkPipeMSTConsistency(0, 0, IsErrMSTNoMat, InconsistMSTName)
+                If IsErrMSTNoMat = 0 Then
+                    PipeObj(ObjIndex).UpdatePipeOnMSTAndIDChange(False)
+                Else
+                    ObjListCount = ObjListCount + 1
+                    If ObjListCount = 1 Then
+                        If ErrorCount > 0 Then
+                            ErrorCount = ErrorCount + 1
+                            ReDim Preserve ErrorChangeLine(ErrorCount)
+                            ErrorChangeLine(ErrorCount) = ""
+                        End If
+                        ErrorCount = ErrorCount + 1
+                        ReDim Preserve ErrorChangeLine(ErrorCount)
+                        ErrorChangeLine(ErrorCount) = "The following pipes had errors setting the Material, Size and Type"
+                    End If
+                    ErrorCount = ErrorCount + 1
+                    ReDim Preserve ErrorChangeLine(ErrorCount)
+                    ErrorChangeLine(ErrorCount) = InconsistMSTName & "'. Open the Pipe Properties Window and correct the settings."
+                End If
+            End If
+        Next
+        PipeCount = 0
+        PipeScratch = Nothing
     End Sub
 
 #End Region
