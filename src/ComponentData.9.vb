@@ -156,7 +156,7 @@ Partial Module ComponentData
         ' moment.
         TempRend = New AFTToolstripRendererSystem
         BeginBGColor = TempRend.ColorTable.ToolStripGradientBegin
-        EndBGColor = TempRend.ColorTable.ToolStripGradientBegin
+        EndBGColor = TempRend.ColorTable.ToolStripGradientEnd
         TempHeaderColor = BeginBGColor
         TempFixedColor = EndBGColor
     End Sub
