@@ -219,10 +219,9 @@ Partial Friend Class ControlValve
 			End If
 
 			If ErrorList.Length > 0 Then
-				' Only the first character of vbCrLf is used as the separator, so every piece
-				' after the first still begins with the line feed. Substring(2) drops each piece's
-				' first two characters, and a piece shorter than two characters throws.
-				Dim arrErrors() As String = ErrorList.Split(vbCrLf)
+				' The whole vbCrLf is used as the separator. Mid drops each piece's first two
+				' characters, and a piece shorter than three characters gives an empty string.
+				Dim arrErrors() As String = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
 				' Skips the last piece, which is what follows the final line break. For two
 				' messages each ending in vbCrLf there are three pieces, so Count - 2 = 1 and only
 				' indexes 0 and 1 are recorded.
@@ -233,7 +232,7 @@ Partial Friend Class ControlValve
 					mvarNumPropDefs = mvarNumPropDefs + 1
 					ReDim Preserve mvarPropDefString(mvarNumPropDefs)
 					ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-					mvarPropDefString(mvarNumPropDefs) = arrErrors(Index).Substring(2)
+					mvarPropDefString(mvarNumPropDefs) = Mid(arrErrors(Index), 3)
 					mvarPropDefStatus(mvarNumPropDefs) = PropertyDefinitionErrorCode.GEN_IGNORABLE
 				Next
 			End If
