@@ -105,7 +105,7 @@ Partial Friend Class ControlValve
                     End If
                 ElseIf LossType = 7 Then
                     If CvKvFromTable = 0 Then
-                        CVValue = "Kv - " & CommonStrings.ToSTR(FullOpenLoss) & ", " & CommonStrings.ToSTR(FullOpenLoss)
+                        CVValue = "Kv - " & CommonStrings.ToSTR(FullOpenLoss)
                     ElseIf mvarOpenPctInfo IsNot Nothing Then
                         CVValue = "Kv Table - " & CommonStrings.ToSTR(mvarOpenPctInfo.GetInterpolatedValue(100, 1, True, False, 0)) & ", " & CommonStrings.ToSTR(FullOpenLoss)
                     Else
@@ -141,7 +141,7 @@ Partial Friend Class ControlValve
             Case 107  'Open percentage data
                 If ValveType = 3 Then
                     CVValue = "N/A"
-                ElseIf mvarOpenPctInfo.NumDataPoints > 0 Then
+                ElseIf mvarOpenPctInfo IsNot Nothing AndAlso mvarOpenPctInfo.NumDataPoints > 0 Then
                     'Return the open percentage data so grid will display it
                     'in a custom grid format specific to a valve
                     TempReportData = mvarOpenPctInfo
