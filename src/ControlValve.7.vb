@@ -163,7 +163,8 @@ Friend Partial Class ControlValve
             End If  'CustomJctDataOnly = False
         End If
 
-        ' These geometric fields are read for every version, after the version-gated blocks.
+        ' For version 2 and later these geometric fields are read here, after the version-gated blocks.
+        If DataStringVersion >= 2 Then
         GetSingleData(DataString, IPos, SepType, FullOpenXt, ErrFlag)
         GetSingleData(DataString, IPos, SepType, FD, ErrFlag)
         GetSingleData(DataString, IPos, SepType, FL, ErrFlag)
@@ -172,6 +173,7 @@ Friend Partial Class ControlValve
         TempStr = "None"
         GetStringData(DataString, IPos, SepType, TempStr, ErrFlag, True)
         IDUnits = TempStr
+        End If
 
         If DataStringVersion >= 3 Then
             If CustomJctDataOnly = False Then
