@@ -110,7 +110,7 @@ Partial Friend Class ControlValve_Form
             EnableTextBox(TXT_Xt, True, False, False)
             ' Focus is moved only to a shown, enabled box and not during loading, so loading does
             ' not steal focus.
-            If TXT_Loss.Enabled And TXT_Loss.Visible And Not LoadFlag Then TXT_Loss.Focus()
+            If TXT_LossSourceFixed.Enabled And TXT_LossSourceFixed.Visible And Not LoadFlag Then TXT_LossSourceFixed.Focus()
             If HighlightOn Then ToggleHighlightTwice()
         End If
     End Sub
@@ -346,10 +346,10 @@ Partial Friend Class ControlValve_Form
             ' To keeps its fixed Wheat colour from setup.
             If CHK_ApplyClosingRate.Checked = False And CHK_ApplyOpeningRate.Checked = False Then
                 'rates not being applied so grayout %open cells
-                If .Rows > 2 Then
+                If .Rows > 3 Then
                     SetGridCellColor(GRD_RateLimits, System.Drawing.SystemColors.ButtonFace, 2, 1, .Rows - 2, 1)
                 End If
-            Else
+            ElseIf .Rows > 3 Then
                 SetGridCellColor(GRD_RateLimits, System.Drawing.Color.White, 2, 1, .Rows - 2, 1)
             End If
 
