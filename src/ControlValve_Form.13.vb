@@ -62,8 +62,8 @@ Partial Class ControlValve_Form
                     Me.mCvVsTime.Visible = True
                     Me.mCvVsOpenPct.Visible = False
                 Case "BTN_EditFailureTransGrid_OpeningTransient"
+                    Me.mAddTime.Visible = True
                     Me.mCvVsTime.Visible = True
-                    Me.mCvVsOpenPct.Visible = False
                     Me.mCvVsOpenPct.Visible = False
                 Case "BTN_EditLossGrid"
                     Me.mAddTime.Visible = False
