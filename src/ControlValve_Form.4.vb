@@ -243,13 +243,15 @@ Partial Friend Class ControlValve_Form
                             .TextMatrix(0, 0) = "Data" & vbCrLf & "Point"
                             .TextMatrix(0, 1) = "Time" & vbCrLf & "(" & Units_Mod.GetCustomDisplayUnit(24, ComponentData.ParameterData.PreferredUnits(24)) & ")"
                             ' Cv is the default here. None and Cv both give Cv, and any option not
-                            ' listed, OPT_Loss_K included, also gives Cv.
+                            ' listed also gives Cv.
                             If OPT_Loss_None.Checked = True Then
                                 .TextMatrix(0, 2) = "Cv"
                             ElseIf OPT_Loss_Cv.Checked = True Then
                                 .TextMatrix(0, 2) = "Cv"
                             ElseIf OPT_Loss_KvConstant.Checked = True Then
                                 .TextMatrix(0, 2) = "Kv"
+                            ElseIf OPT_Loss_K.Checked = True Then
+                                .TextMatrix(0, 2) = "K"
                             Else
                                 .TextMatrix(0, 2) = "Cv"
                             End If
