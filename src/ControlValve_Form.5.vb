@@ -433,8 +433,9 @@ Partial Friend Class ControlValve_Form
 	End Sub
 
 	Private Sub BTN_SizingSummary_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_SizingSummary.Click
-		Dim ControlValve_CostSummary_Form As New CostSummary_Form()
-		ControlValve_CostSummary_Form.ShowDialog(Me)
+		Using ControlValve_CostSummary_Form As New CostSummary_Form()
+			ControlValve_CostSummary_Form.ShowDialog(Me)
+		End Using
 	End Sub
 
 #End Region 'Sub ControlValve_Form
