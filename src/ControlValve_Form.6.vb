@@ -88,6 +88,7 @@ Partial Friend Class ControlValve_Form
                         FormJctObj.JControlValve.OpenPctInfo.CopyMeFrom(CvVsTime_Form.LocalPctOpen)
                         FormJctObj.JControlValve.OpenPctProfile = CvVsTime_Form.OpenPctProfile
                         GRD_PctOpen.Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
+                        ResetMaxGridRowsOnDataLoad(GRD_PctOpen, FormJctObj.JControlValve.OpenPctInfo.NumDataPoints, 1, True)
                         LoadPctOpenGridHeaders(False)
                         With FormJctObj.JControlValve.OpenPctInfo
                             For IC = 1 To .NumDataPoints
@@ -310,7 +311,7 @@ Partial Friend Class ControlValve_Form
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
             QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
-            Junction_Mod.LoadCustomData(CMB_CustomList, 5)
+            Junction_Mod.LoadCustomData(CMB_CustomList, 9)
             LoadFlag = False
             Exit Sub
         ElseIf CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then
