@@ -275,6 +275,9 @@ Partial Friend Class ControlValve_Form
                             TXT_LossSourceFixed.BackColor = ControlColor
                             TXT_Xt.BackColor = ControlColor
                         End If
+                    ElseIf OPT_Loss_K.Checked Then
+                        TXT_LossSourceFixed.BackColor = ControlColor
+                        TXT_Xt.BackColor = ControlColor
                     End If
                     TXT_EventValue_FirstEvent.BackColor = ControlColor
                     TXT_EventValue_SecondEvent.BackColor = ControlColor
