@@ -232,7 +232,7 @@ Partial Class ControlValve_Form
         Me.OPT_SpecialCondition_NeverControl.Size = New System.Drawing.Size(157, 19)
         Me.OPT_SpecialCondition_NeverControl.TabIndex = 3
         Me.OPT_SpecialCondition_NeverControl.TabStop = True
-        Me.OPT_SpecialCondition_NeverControl.Tag = "2"
+        Me.OPT_SpecialCondition_NeverControl.Tag = "3"
         Me.OPT_SpecialCondition_NeverControl.Text = "Fully Open - Never Control"
         Me.OPT_SpecialCondition_NeverControl.UseVisualStyleBackColor = False
         Me.OPT_SpecialCondition_NoControl.BackColor = System.Drawing.SystemColors.Control
