@@ -733,11 +733,11 @@ Skip:
 #End Region
     Private Sub TAB_FailureTransientData_ClosingTransient_Click(ByVal sender As Object, ByVal e As EventArgs)
         FRM_FailureTransientTab_ClosingTransient.Enabled = True
-        FRM_FailureTransientTab_ClosingTransient.Enabled = False
+        FRM_FailureTransientTab_OpeningTransient.Enabled = False
     End Sub
     Private Sub TAB_FailureTransientData_OpeningTransient_Click(ByVal sender As Object, ByVal e As EventArgs)
         FRM_FailureTransientTab_ClosingTransient.Enabled = False
-        FRM_FailureTransientTab_ClosingTransient.Enabled = True
+        FRM_FailureTransientTab_OpeningTransient.Enabled = True
     End Sub
     Private Sub TAB_ControlTransientData_FirstTransient_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TAB_ControlTransientData_FirstTransient.Click
         FRM_ControlTransientTab_FirstTransient.Enabled = True
