@@ -892,6 +892,7 @@ Partial Friend Class CostApplicationMgr_Form
                     ObjRow = ObjRow + 1
                     .set_TextMatrix(ObjRow, 1, "All Connected Libraries")
                     .set_RowData(ObjRow, BuildRowID(-1, ObjIncr, catEnum.catCostDBs, -9999, "A"))
+                    .set_IsSubtotal(ObjRow, True)
                     .set_RowOutlineLevel(ObjRow, 3)
                     If isApplyToAll Then
                         SetGridCellDataInteger(GRD_CostApply, -3, ObjRow, 1)
@@ -923,6 +924,7 @@ Partial Friend Class CostApplicationMgr_Form
                         .InitCellDataStructForRow(.Rows - 1)
                         .set_TextMatrix(ObjRow, 1, "  " & mvarPipeCostDBs(i))
                         .set_RowData(ObjRow, BuildRowID(-1, ObjIncr, catEnum.catCostDBs, i, ""))
+                        .set_IsSubtotal(ObjRow, True)
                         .set_RowOutlineLevel(ObjRow, 4)
                         If isApplyToAll Then
                             .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, ObjRow, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexUnchecked
