@@ -23,8 +23,9 @@ Partial Friend Class CostApplicationMgr_Form
 		'the click event causes the cell to lose focus and the pending
 		'typed value gets lost)
 		If (RowOnFocus > 0 And ColOnFocus > 0) Then
-			GRD_CostApply_ValidateEdit(Me.GRD_CostApply, New C1.Win.C1FlexGrid.ValidateEditEventArgs(RowOnFocus, ColOnFocus, Cancel))
-			If Cancel Then Exit Sub
+			Dim ValidateArgs As New C1.Win.C1FlexGrid.ValidateEditEventArgs(RowOnFocus, ColOnFocus, Cancel)
+			GRD_CostApply_ValidateEdit(Me.GRD_CostApply, ValidateArgs)
+			If ValidateArgs.Cancel Then Exit Sub
 			' Runs AfterEdit after ValidateEdit, like a normal commit, so the typed value is
 			' stored before the reset overwrites rows.
 			Call GRD_CostApply_AfterEdit(Me.GRD_CostApply, New C1.Win.C1FlexGrid.RowColEventArgs(RowOnFocus, ColOnFocus))
