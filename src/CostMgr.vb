@@ -71,8 +71,8 @@ Friend Class CostMgr
         Dim ItemIndex As Integer
         TableIsUsed = False
         For ItemIndex = 1 To mvarNumberOfCostItems
-            If mvarCostItem(ItemIndex).SizeScaleTable = TableName Then TableIsUsed = False : Exit Function
-            If mvarCostItem(ItemIndex).TimeScaleTable = TableName Then TableIsUsed = False : Exit Function
+            If mvarCostItem(ItemIndex).SizeScaleTable = TableName Then TableIsUsed = True : Exit Function
+            If mvarCostItem(ItemIndex).TimeScaleTable = TableName Then TableIsUsed = True : Exit Function
         Next ItemIndex
     End Function
 
@@ -470,16 +470,17 @@ Friend Class CostMgr
 
         ' Keeps only the heading column before the items of the matching group are written.
         LocalGrid.Cols = 1
+        ColLocIndex = 0
         For GroupIndex = startGroupIndex To endGroupIndex
             With CostGroup(GroupIndex)
                 If .RefersToType = CostRefersToType Then
-                    LocalGrid.Cols = .NumberOfCostItems + 1
+                    LocalGrid.Cols = LocalGrid.Cols + .NumberOfCostItems
                     For ItemIndex = 1 To .NumberOfCostItems
                         With .CostItem(ItemIndex)
-                            ' The column equals the item's position in its group. Its ColData
+                            ' Columns run on from those of the previous matching group. Its ColData
                             ' below records group and cost ID, for example "g3-id10010111" for
                             ' group 3.
-                            ColLocIndex = ItemIndex
+                            ColLocIndex = ColLocIndex + 1
                             LocalGrid.TextMatrix(0, ColLocIndex) = "Cost #" & CommonStrings.ToSTR(ColLocIndex)
                             LocalGrid.TextMatrix(grdRowEnum.grdRowDescription, ColLocIndex) = .Name
                             ObjectCostType = GetObjectiveCostTypeNameFromID(.CostID, True)
@@ -1170,18 +1171,18 @@ EndForLoops:
             ' The reference columns are added only when listing all groups: three for pipes (type
             ' 2) and two for junctions (type 1).
             If AddAll = True And CostRefersToType = 2 Then
-                .Add("Material")
-                .Add("Size")
-                .Add("Mat Type")
+                .Add("Material", "Material")
+                .Add("Size", "Size")
+                .Add("Mat Type", "Mat Type")
             ElseIf AddAll = True And CostRefersToType = 1 Then
-                .Add("Jct Type")
-                .Add("Jct Name")
+                .Add("Jct Type", "Jct Type")
+                .Add("Jct Name", "Jct Name")
             End If
 
-            .Add("Name")
-            .Add("Cost Type")
-            .Add("Value")
-            .Add("Per")
+            .Add("Name", "Name")
+            .Add("Cost Type", "Cost Type")
+            .Add("Value", "Value")
+            .Add("Per", "Per")
         End With
         For GroupIndex = startGroupIndex To endGroupIndex
             With CostGroup(GroupIndex)
@@ -1190,6 +1191,7 @@ EndForLoops:
                         If AddAll = True And CostRefersToType = 2 Then
                             temp = GetFieldFromReference(1, .RefersToName, sepTypeEnum.SepTypeComma)
                             thisItem = LocalListView.Items.Add(temp)
+                            PadSubItems(thisItem, LocalListView.Columns.Count)
 
                             thisItem.SubItems(LocalListView.Columns("Size").Index).Text = GetFieldFromReference(2, .RefersToName, sepTypeEnum.SepTypeComma)
                             thisItem.SubItems(LocalListView.Columns("Mat Type").Index).Text = GetFieldFromReference(3, .RefersToName, sepTypeEnum.SepTypeComma)
@@ -1197,10 +1199,12 @@ EndForLoops:
                         ElseIf AddAll = True And CostRefersToType = 1 Then
                             temp = GetFieldFromReference(1, .RefersToName, sepTypeEnum.SepTypeComma)
                             thisItem = LocalListView.Items.Add(temp)
+                            PadSubItems(thisItem, LocalListView.Columns.Count)
                             thisItem.SubItems(LocalListView.Columns("Jct Name").Index).Text = GetFieldFromReference(2, .RefersToName, sepTypeEnum.SepTypeComma)
                             thisItem.SubItems(LocalListView.Columns("Name").Index).Text = .CostItem(ItemIndex).Name
                         Else
                             thisItem = LocalListView.Items.Add(.CostItem(ItemIndex).Name)
+                            PadSubItems(thisItem, LocalListView.Columns.Count)
                         End If
                         temp = CommonStrings.ToSTR(.CostItem(ItemIndex).CostValue)
                         thisItem.SubItems(LocalListView.Columns("Cost Type").Index).Text = GetObjectiveCostTypeNameFromID(.CostItem(ItemIndex).CostID, False)
@@ -1214,6 +1218,12 @@ EndForLoops:
                 End If
             End With 'CostGroup(GroupIndex)
         Next GroupIndex
+    End Sub
+
+    Private Sub PadSubItems(ByVal LocalItem As System.Windows.Forms.ListViewItem, ByVal NumColumns As Integer)
+        Do While LocalItem.SubItems.Count < NumColumns
+            LocalItem.SubItems.Add("")
+        Loop
     End Sub
 
     ''' <summary>
@@ -1972,6 +1982,7 @@ EndForLoops:
             .CostPer = GetCostPerFromID(NewCostID)
             .UsedByJct = DoesCostApplyTo(NewCostID, 1)
             .UsedByPipe = DoesCostApplyTo(NewCostID, 2)
+            .IndependentUnits = NewIndependentUnits
             .DependentUnits = NewDependentUnits
             .CostValue = NewCostValue
             .MaterialName = NewMaterial
