@@ -403,9 +403,9 @@ Friend Class CostSummary_Form
                                                     FittingLossKey = NewItemKey & "-ali" & ToSTR(FittingLossNum)
                                                     'Does this pipe have a pipe cost for this AddLoss from this database?
                                                     If ComponentData.AddLossCostDatabase.DoesCostForObjectExist(ToSTR(FittingLossNum), DatabaseObj(DBIndex).Description, ComponentData.objtypesEnum.objtypeBoth) Then
-                                                        nodTmp = AddNodeToTreeView(TVW_CostDBs, NewSectionKey, NewItemKey, .NumberAndName(True, 1, False), costdbimageEnum.costdbimageFittingLoss, Nothing)
+                                                        nodTmp = AddNodeToTreeView(TVW_CostDBs, NewSectionKey, FittingLossKey, .NumberAndName(True, 1, False) & " - " & FittingLossName, costdbimageEnum.costdbimageFittingLoss, Nothing)
                                                     Else
-                                                        nodTmp = AddNodeToTreeView(TVW_CostDBs, NewSectionKey, NewItemKey, .NumberAndName(True, 1, False) & "  **no data**", costdbimageEnum.costdbimageNoData, Nothing)
+                                                        nodTmp = AddNodeToTreeView(TVW_CostDBs, NewSectionKey, FittingLossKey, .NumberAndName(True, 1, False) & " - " & FittingLossName & "  **no data**", costdbimageEnum.costdbimageNoData, Nothing)
                                                     End If
                                                 End If
                                             Next kndx
@@ -447,9 +447,9 @@ Friend Class CostSummary_Form
 
                                                 'Does this pipe have a pipe cost for this AddLoss from this database?
                                                 If ComponentData.AddLossCostDatabase.DoesCostForObjectExist(ToSTR(FittingLossNum), DatabaseObj(DBIndex).Description, ComponentData.objtypesEnum.objtypeBoth) Then
-                                                    nodTmp = AddNodeToTreeView(TVW_CostDBs, SectionKey, NewItemKey, .NumberAndName(True, 1, False), costdbimageEnum.costdbimageFittingLoss, Nothing)
+                                                    nodTmp = AddNodeToTreeView(TVW_CostDBs, SectionKey, FittingLossKey, .NumberAndName(True, 1, False) & " - " & FittingLossName, costdbimageEnum.costdbimageFittingLoss, Nothing)
                                                 Else
-                                                    nodTmp = AddNodeToTreeView(TVW_CostDBs, SectionKey, NewItemKey, .NumberAndName(True, 1, False) & "  **no data**", costdbimageEnum.costdbimageNoData, Nothing)
+                                                    nodTmp = AddNodeToTreeView(TVW_CostDBs, SectionKey, FittingLossKey, .NumberAndName(True, 1, False) & " - " & FittingLossName & "  **no data**", costdbimageEnum.costdbimageNoData, Nothing)
                                                 End If
                                             End If
                                         Next kndx
@@ -464,6 +464,7 @@ Friend Class CostSummary_Form
                     PipeNum = PipeIndexes(Num)
 
                     With PipeObj(PipeNum)
+                        LocCostItemName = ""
                         If .OptimizeFlag > 2 Then
                             ' For OptimizeFlag above 2 the label names the pipe's group, but only
                             ' when the group name resolves to a group number above 0.
@@ -944,6 +945,7 @@ Friend Class CostSummary_Form
                             nodTmp = AddNodeToTreeView(TVW_Links, MainLinkKey, DepDesignPipeTitle & ToSTR(PipeTags(Num)), .NumberAndName(True, 1, False) & " -- Dependent Design Link" & NumLnks, linkEnum.linkDependent, Nothing)
                         End If
                     Else
+                        NumLnks = ""
                         nodTmp = AddNodeToTreeView(TVW_Links, LinkSectionTitle, DepDesignPipeTitle & ToSTR(PipeTags(Num)), .NumberAndName(True, 1, False) & " -- Linking Error" & NumLnks, linkEnum.LinkErr, Nothing)
                     End If
                 End If
@@ -1068,7 +1070,7 @@ Friend Class CostSummary_Form
                         With JctObj(JctIndex).JPump
                             For JNdx = 1 To .NumConstraints
                                 ConstraintKey = PumpBlock & ToSTR(PumpConstraints.GetConstraintSetIndex(.ConstraintName(JNdx)))
-                                nodTmp = AddNodeToTreeView(TVW_Constraints, ConstraintKey, ConstraintKey & ToSTR(ConstraintIndex), JctObj(JctIndex).NumberAndName(True, 1, False), constraintEnum.constraintSpecificPump, Nothing)
+                                nodTmp = AddNodeToTreeView(TVW_Constraints, ConstraintKey, ConstraintKey & ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), constraintEnum.constraintSpecificPump, Nothing)
                             Next JNdx
                         End With
                     End If
@@ -1101,7 +1103,7 @@ Friend Class CostSummary_Form
                         With JctObj(JctIndex).JControlValve
                             For JNdx = 1 To .NumConstraints
                                 ConstraintKey = CVBlock & ToSTR(CVConstraints.GetConstraintSetIndex(.ConstraintName(JNdx)))
-                                nodTmp = AddNodeToTreeView(TVW_Constraints, ConstraintKey, ConstraintKey & ToSTR(ConstraintIndex), JctObj(JctIndex).NumberAndName(True, 1, False), constraintEnum.constraintSpecificCV, Nothing)
+                                nodTmp = AddNodeToTreeView(TVW_Constraints, ConstraintKey, ConstraintKey & ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), constraintEnum.constraintSpecificCV, Nothing)
                             Next JNdx
                         End With
                     End If
@@ -1137,7 +1139,7 @@ Friend Class CostSummary_Form
 
                             For JNdx = 1 To .NumConstraints
                                 ConstraintKey = JctBlock & ToSTR(JctConstraints.GetConstraintSetIndex(.ConstraintName(JNdx)))
-                                nodTmp = AddNodeToTreeView(TVW_Constraints, ConstraintKey, ConstraintKey & ToSTR(ConstraintIndex), JctObj(JctIndex).NumberAndName(True, 1, False), constraintEnum.constraintSpecificJct, Nothing)
+                                nodTmp = AddNodeToTreeView(TVW_Constraints, ConstraintKey, ConstraintKey & ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), constraintEnum.constraintSpecificJct, Nothing)
                             Next JNdx
                         End If
                     End With
@@ -1228,7 +1230,7 @@ Friend Class CostSummary_Form
             Next Num
 
             If NumErr > 0 Then
-                nodTmp = TVW_RangeSets.Nodes.Item(RangeSetKey & ToSTR(0))
+                nodTmp = FindTreeNodeByNameKey(TVW_RangeSets, RangeSetKey & ToSTR(0))
 
                 If NumErr = 1 Then
                     nodTmp.Text = "Pipes With An Invalid Common Size Group (1 pipe)"
