@@ -251,7 +251,6 @@ Friend Class CreateCvVsTime_Form
 
           OPT_Type_PreDefined.Visible = False
           OPT_Type_PreDefined.Visible = False
-          Exit Sub
       End Select
       ' The transferred path disables the predefined option, so this block runs only in
       ' open-percent-only mode when a table is supplied. The profile handlers above clear the grid
@@ -686,7 +685,7 @@ Friend Class CreateCvVsTime_Form
     ' In predefined mode every keystroke rebuilds the table from the selected profile, scaled to
     ' the typed full-open value.
     If Me.OPT_Type_PreDefined.Checked Then
-      If Me.TXT_FullOpenLoss.Text.Length > 0 Then
+      If IsNumeric(Me.TXT_FullOpenLoss.Text) Then
         Me.cmb_PreDefinedValues.Enabled = True
         cmb_PreDefinedValues_SelectedIndexChanged(Me, Nothing)
       Else
@@ -738,7 +737,7 @@ Friend Class CreateCvVsTime_Form
           .EditText = ""
           e.Cancel = True
           Exit Sub
-        ElseIf e.Col = 1 And (CSingle(.EditText) < 0 Or CSingle(.EditText) > 100) Then
+        ElseIf e.Col = 1 AndAlso .EditText <> "" AndAlso (CSingle(.EditText) < 0 Or CSingle(.EditText) > 100) Then
           Dim ErrMsg As String
           ErrMsg = "Only numbers between 0 and 100 are allowed."
           ErrMsg = ErrMsg & vbCrLf & "Please enter a number between 0 and 100."
@@ -748,7 +747,7 @@ Friend Class CreateCvVsTime_Form
           e.Cancel = True
           Exit Sub
 
-        ElseIf e.Col = 2 And CSingle(.EditText) < 0 Then
+        ElseIf e.Col = 2 AndAlso .EditText <> "" AndAlso CSingle(.EditText) < 0 Then
           Dim ErrMsg As String
           ErrMsg = "Only positive numbers are allowed."
           ErrMsg = ErrMsg & vbCrLf & "Please enter a value greater than zero."
@@ -851,6 +850,8 @@ Friend Class CreateCvVsTime_Form
 
     If Me.OPT_Type_Linear.Checked Then
       OpenPctProfile = OpenPctProfileEnum.OpenPctProfileOptionLinear
+    ElseIf Me.OPT_Type_EqualPercentage.Checked Then
+      OpenPctProfile = OpenPctProfileEnum.OpenPctProfileOptionEqualPercentage
     ElseIf Me.OPT_Type_Transferred.Checked Then
       ' A transferred table is recorded as user-defined because its rows are carried as data.
       OpenPctProfile = OpenPctProfileEnum.OpenPctProfileOptionUserDefined
