@@ -84,9 +84,9 @@ Friend Class CreateMixture_Form
             ' The export line holds the mixture name, a unit code (1 mass, 2 mole) and the
             ' component count, then name, IR and fraction (0 to 1) for each component, as in
             ' "Mix,1,2,A,11,0.4,B,12,0.6".
-            MixString = TXT_NewMixtureName.Text & "," & 1 & "," & TempMixFluid.CPNumFluidsInMixture
+            MixString = RemoveFluidComma(TXT_NewMixtureName.Text) & "," & 1 & "," & TempMixFluid.CPNumFluidsInMixture
         ElseIf FluidUC.OPT_MixtureFraction_Mole.Checked Then
-            MixString = TXT_NewMixtureName.Text & "," & 2 & "," & TempMixFluid.CPNumFluidsInMixture
+            MixString = RemoveFluidComma(TXT_NewMixtureName.Text) & "," & 2 & "," & TempMixFluid.CPNumFluidsInMixture
         End If
 
         With TempMixFluid
@@ -131,8 +131,12 @@ Friend Class CreateMixture_Form
         FileOpen(FileNo, FORMMDI.CMDialogOpen.FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
 
         ' Only the first line of the file is read, matching the single line written by export.
-        Dim LineString As String = LineInput(FileNo)
-        FileClose(FileNo)
+        Dim LineString As String
+        Try
+            LineString = LineInput(FileNo)
+        Finally
+            FileClose(FileNo)
+        End Try
 
         Dim StartPos As Integer = 0
         Dim BeginStringPos As Integer = 1
@@ -159,14 +163,15 @@ Friend Class CreateMixture_Form
 
         Select Case UnitType
             Case 1
-                GRD_Data.Text = "Mass" & vbNewLine & "Fraction (%)"
+                GRD_Data.TextMatrix(0, 2) = "Mass" & vbNewLine & "Fraction (%)"
                 LBL_Fraction.Text = "Mass &Fraction:"
             Case 2
-                GRD_Data.Text = "Mole" & vbNewLine & "Fraction (%)"
+                GRD_Data.TextMatrix(0, 2) = "Mole" & vbNewLine & "Fraction (%)"
                 LBL_Fraction.Text = "Mole &Fraction:"
         End Select
 
         GetIntegerData(LineString, BeginStringPos, sepTypeEnum.SepTypeComma, NumFluids, ReadOK)
+        ClearGrid()
         TempMixFluid.ClearAllMixtures()
 
         For FluidNo = 1 To NumFluids
@@ -195,6 +200,8 @@ Friend Class CreateMixture_Form
                 End With
             Else
                 ClearGrid()
+                TempMixFluid.ClearAllMixtures()
+                LBL_TotalFraction.Text = ToSTR(UpdateTotalFraction())
                 Exit Sub
             End If
         Next
@@ -243,7 +250,7 @@ Friend Class CreateMixture_Form
                     End With
             End If
         End With
-        Form2.Close()
+        Form2.Dispose()
     End Sub
     Private Sub CreateMixtureForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim KeyCode As Integer = eventArgs.KeyCode
@@ -360,7 +367,7 @@ Friend Class CreateMixture_Form
             .Col = 2
             ' The old text is kept so it can be put back if the remainder comes out negative.
             StrHolder = .Text
-            .Text = ""
+            .Text = "0"
             'Verify that fraction is less than 100% (RemainFrac >= 0)
             RemainFrac = 100 - UpdateTotalFraction()
             If RemainFrac < 0 Then
@@ -608,6 +615,7 @@ Friend Class CreateMixture_Form
             ' and only a later change of the total label can turn it on again.
             ClearGrid()
             TempMixFluid.ClearAllMixtures()
+            LBL_TotalFraction.Text = ToSTR(UpdateTotalFraction())
             BTN_OK.Enabled = False
         End If
     End Sub
@@ -740,18 +748,17 @@ Friend Class CreateMixture_Form
         With TempMixFluid
             'Get new mixture key int
             MixIndex = 0
-            ' Each pass clears Err before the next index is tried, so only the Add in the current
-            ' pass decides whether the loop goes on. MixIndex ends on the index whose key was
-            ' accepted, and the component keys below reuse it.
+            ' Indices are tried in turn until one gives a key not yet in the tree. MixIndex ends
+            ' on that index, and the component keys below reuse it.
             Do
                 Err.Clear()
                 MixIndex = MixIndex + 1
                 MixKey = Fluid_Mod.MixKey(1, MixIndex)
-                ' The " (mixture)" suffix is what RemoveEndParentheticalString removes in
-                ' OtherMixturesExist before comparing with OriginalMixtureName.
-                CompTree = FluidUC.TVW_ProjectFluids.Nodes.Add(MixKey, .FluidName & " (mixture)")
-                CompTree.Tag = MixKey
-            Loop While Err.Number
+            Loop While FluidUC.TVW_ProjectFluids.Nodes.ContainsKey(MixKey)
+            ' The " (mixture)" suffix is what RemoveEndParentheticalString removes in
+            ' OtherMixturesExist before comparing with OriginalMixtureName.
+            CompTree = FluidUC.TVW_ProjectFluids.Nodes.Add(MixKey, .FluidName & " (mixture)")
+            CompTree.Tag = MixKey
 
             For AppNo = 1 To .CPNumFluidsInMixture
                 CompName = .CPMixture(AppNo).Fluidname & " (" & ToSTR(100 * .CPMixture(AppNo).MixtureFraction) & "%)"
@@ -954,14 +961,14 @@ Friend Class CreateMixture_Form
             GRD_Data.Row = 0
 
             If MixtureType = MixtureTypeEnum.REFPROP Then
-                If Node1.LastNode.Index > 20 Then
+                If Node1.Nodes.Count > 20 Then
                     ShowMessage("This mixture has more than 20 components which is the max allowable by REFPROP. Some components will be truncated.", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
             End If
 
 
             'Load the nodes for this mixture
-            For MixIndex = Node1.FirstNode.Index To Math.Min(Node1.LastNode.Index, RefProp.MaxComps - 1)
+            For MixIndex = Node1.FirstNode.Index To If(MixtureType = MixtureTypeEnum.REFPROP, Math.Min(Node1.LastNode.Index, RefProp.MaxComps - 1), Node1.LastNode.Index)
                 MixComp = MixComp + 1
                 .AddMixtureItem()
 
