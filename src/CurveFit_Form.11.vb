@@ -354,8 +354,8 @@ Partial Friend Class CurveFit_Form
                 .RowHeight(I) = 17
             Next I
             .ColWidth(0) = 60
-            ' NewGrdWidth keeps the column 0 width through the loop. The width set below is
-            ' therefore CInt(60 + 21) = 81, then capped at the width the grid had on entry.
+            ' NewGrdWidth starts at the column 0 width and each data column width is added in the
+            ' loop. The width set below is that sum plus 21, then capped at the width the grid had on entry.
             NewGrdWidth = .ColWidth(0)
             .FixedAlignment(0) = 5
             For J = 1 To .Cols - 1
@@ -393,6 +393,7 @@ Partial Friend Class CurveFit_Form
                     Case Else
                         .ColWidth(J) = 110
                 End Select
+                NewGrdWidth = NewGrdWidth + .ColWidth(J)
                 .FixedAlignment(J) = 5
                 .ColAlignment(J) = 8
 
