@@ -161,7 +161,7 @@ Partial Friend Class CurveFit_Form
                    Case formusageEnum.formusageReliefValve
                        If RawDataObj IsNot Nothing Then
                            With RawDataObj
-                               .XUnits = GetRENVEVIAInternalUnit(ColUnitFamily(Col), GRD_Data.Cell(CellPropertySettings.flexcpText, 2, GetGridColForDataType(CurveFit_Form.colDataTypeEnum.colDataTypeHeadPressure)))
+                               .XUnits = GetRENVEVIAInternalUnit(ColUnitFamily(GetGridColForDataType(CurveFit_Form.colDataTypeEnum.colDataTypeHeadPressure)), GRD_Data.Cell(CellPropertySettings.flexcpText, 2, GetGridColForDataType(CurveFit_Form.colDataTypeEnum.colDataTypeHeadPressure)))
                                .YUnits(1) = "None"
                            End With
                        End If
