@@ -191,10 +191,6 @@ Partial Friend Class CurveFit_Form
 
         If EXE_Mode Then On Error Resume Next
 
-        ' The grid is cleared before the format dialog. If that dialog is cancelled, the grid
-        ' stays empty.
-        Call ClearGrid(CurrentEditGrid)
-
         ' The file name is read from the shared MDI dialog, not from the return value of
         ' DisplayOpenFileDialog.
         sFileToImport = FORMMDI.CMDialogOpen.FileName
@@ -270,6 +266,8 @@ Partial Friend Class CurveFit_Form
 
         iResponse = p_ImportFormatForm.ShowDialog(Me)
         If iResponse <> Windows.Forms.DialogResult.OK Then Exit Sub
+
+        Call ClearGrid(CurrentEditGrid)
 
         iSeparator = p_ImportFormatForm.Separator
         blnIgnoreFirstLine = p_ImportFormatForm.IgnoreFirstLine
@@ -372,8 +370,9 @@ Partial Friend Class CurveFit_Form
                 PumpConfigDataStatus = ConfigStatus.statusEditing
             End If
         End If
-        ' Solid properties always clean the mesh grid. Every other usage cleans the data grid.
-        Call RemoveNonNumericInGrid(If(mvarFormUsageType = formusageEnum.formusageSolidProperties, GRD_MeshData, GRD_Data), 3, -1, 1)
+        ' Solid properties clean the mesh grid unless the data grid is the edit target. Every
+        ' other usage cleans the data grid.
+        Call RemoveNonNumericInGrid(If(mvarFormUsageType = formusageEnum.formusageSolidProperties AndAlso CurrentEditGrid <> EditGridEnum.editgridData, GRD_MeshData, GRD_Data), 3, -1, 1)
         ' Solid properties keep their grid layout. Only the other usages are resized and
         ' recoloured.
         If mvarFormUsageType <> formusageEnum.formusageSolidProperties Then
