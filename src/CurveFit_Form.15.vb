@@ -185,15 +185,16 @@ Partial Friend Class CurveFit_Form
                                 ' constants of the current column.
                                 If mvarMaxGraphX <= 0 Or mvarMaxGraphX > 1.0E+20 Then
                                     mvarMaxGraphX = GetMaxXAxisValue(.ConstVal, .NumConstants)
+                                    If mvarFormUsageType = formusageEnum.formusageNSLHerschelBulkley Then
+                                        mvarMaxGraphX = RoundNumber(mvarMaxGraphX ^ nPowerLaw, 1, 1)
+                                    End If
                                     txtMAxTextBoxCtrl.Text = mvarMaxGraphX
                                 End If
                                 mvarMinGraphX = GetMinXAxisValue(.ConstVal, .NumConstants)
 
-                                ' Both X limits are raised to nPowerLaw and rounded after they are
-                                ' obtained. This is applied to whatever mvarMaxGraphX holds at
-                                ' this point.
+                                ' Min X is raised to nPowerLaw and rounded after it is obtained.
+                                ' Max X is raised only when it is recomputed from the constants.
                                 If mvarFormUsageType = formusageEnum.formusageNSLHerschelBulkley Then
-                                    mvarMaxGraphX = RoundNumber(mvarMaxGraphX ^ nPowerLaw, 1, 1)
                                     mvarMinGraphX = RoundNumber(mvarMinGraphX ^ nPowerLaw, 1, 1)
                                 End If
                             End With 'Curve fit constants
