@@ -463,7 +463,8 @@ Partial Friend Class CurveFit_Form
                     If PumpCompType = pumpcomptypeEnum.pumpcomptypeCompressorMap Then
                         LBL_RefDensityAllConfigs.BringToFront()
                         LBL_RefDensityAllConfigs.Left = 200
-                        LBL_RefDensityAllConfigs.Top = LBL_RefDensityAllConfigs.Top - 10
+                        Static refDensityLabelTop As Integer = LBL_RefDensityAllConfigs.Top
+                        LBL_RefDensityAllConfigs.Top = refDensityLabelTop - 10
                         LBL_RefDensityAllConfigs.Width = 240
                         LBL_RefDensityAllConfigs.Height = 15
                     End If
