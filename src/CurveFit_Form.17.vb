@@ -99,6 +99,7 @@ Partial Friend Class CurveFit_Form
                                             ' The first Y value of a row is added with group 1 and
                                             ' row argument -2.
                                             RowNum = RawDataObj.AddXYData(DepVar, IndVar, 1, -2)
+                                            verticalLine = False
 
                                         Else
                                             TempRowNum = RawDataObj.AddXYData(DepVar, IndVar, col - 1, RowNum)
