@@ -99,6 +99,7 @@ ErrHandler:
                     ' The fit can leave the status at editing. Closing is then abandoned, so
                     ' uncurved data is never accepted.
                     If PumpConfigDataStatus = ConfigStatus.statusEditing Then
+                        mvarDontShowGraph = False
                         Exit Sub 'Didn't work. Probably because we are flow matching
                     End If
                     Call BTN_Accept_Click(BTN_Accept, New System.EventArgs())
@@ -140,6 +141,7 @@ ErrHandler:
                         mvarDontShowGraph = True
                         Call BTN_PerformCurveFit_Click(BTN_PerformCurveFit, New System.EventArgs())
                         If PumpConfigDataStatus = ConfigStatus.statusEditing Then
+                            mvarDontShowGraph = False
                             Exit Sub 'Didn't work. Probably because we are flow matching
                         End If
                         Call BTN_Accept_Click(BTN_Accept, New System.EventArgs())
