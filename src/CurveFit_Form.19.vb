@@ -190,18 +190,18 @@ Partial Friend Class CurveFit_Form
 
             'Insert Loss Factor Values.
             j = 2
-            ColUnitFamily(j) = 31
+            ColUnitFamily(j) = If(SourceForm.OPT_Loss_CvVariable.Checked, 31, 40)
             GRD_Data.Cell(CellPropertySettings.flexcpText, 1, j) = "Loss Factor"
             UnitString = RawDataObj.YUnits(1)
 
             'Make sure the Current Units are available.
             If UnitsExist(UnitString) = True Then
-                GRD_Data.Cell(CellPropertySettings.flexcpText, 2, j) = GetCustomDisplayUnit(31, UnitString)
+                GRD_Data.Cell(CellPropertySettings.flexcpText, 2, j) = GetCustomDisplayUnit(ColUnitFamily(j), UnitString)
                 ColUnits(j) = UnitString
             Else
                 'Use default unit.
                 UnitString = ParameterData.PreferredUnits(ColUnitFamily(j))
-                GRD_Data.Cell(CellPropertySettings.flexcpText, 2, j) = GetCustomDisplayUnit(31, UnitString)
+                GRD_Data.Cell(CellPropertySettings.flexcpText, 2, j) = GetCustomDisplayUnit(ColUnitFamily(j), UnitString)
                 ColUnits(j) = UnitString
             End If
         End With
