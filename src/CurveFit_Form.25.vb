@@ -454,7 +454,7 @@ Partial Friend Class CurveFit_Form
 
         ItemSelectedToFitCurve(16) = True
         LoadFlag = False
-        Windows.Forms.Cursor.Current = Cursors.WaitCursor
+        Windows.Forms.Cursor.Current = Cursors.Default
 
         UpdateEqn()
         SetConstantGridHeaders()
