@@ -423,6 +423,9 @@ Partial Friend Class CurveFit_Form
         If CurrentEditGrid = EditGridEnum.editgridPressDensity Or CurrentEditGrid = EditGridEnum.editgridPressEnthalpy Then
             mImport.Visible = False
             mChangeMaxDataPoints.Visible = False
+            mClear.Visible = True
+            mPaste.Visible = True
+            ToolStripSeparator1.Visible = True
         ElseIf CurrentEditGrid = EditGridEnum.editgridMeshData AndAlso CMB_MeshDataType.SelectedIndex = 1 Then
             mImport.Visible = False
             mClear.Visible = False
