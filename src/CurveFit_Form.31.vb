@@ -204,7 +204,7 @@ Partial Friend Class CurveFit_Form
                 Select Case mvarFormUsageType
                     Case formusageEnum.formusagePump
                         Select Case PumpCompType
-                            Case pumpcomptypeEnum.pumpcomptypePump
+                            Case pumpcomptypeEnum.pumpcomptypePump, pumpcomptypeEnum.pumpcomptypePAT
                                 TStr = "Only real numbers are allowed for pump data."
                             Case pumpcomptypeEnum.pumpcomptypeCompressor, pumpcomptypeEnum.pumpcomptypeCompressorMap
                                 TStr = "Only real numbers are allowed for compressor data."
@@ -256,7 +256,7 @@ Partial Friend Class CurveFit_Form
                         Select Case mvarFormUsageType
                             Case formusageEnum.formusagePump
                                 Select Case PumpCompType
-                                    Case pumpcomptypeEnum.pumpcomptypePump
+                                    Case pumpcomptypeEnum.pumpcomptypePump, pumpcomptypeEnum.pumpcomptypePAT
                                         TStr = "Only real numbers are allowed for pump data. Please enter a new value."
                                     Case pumpcomptypeEnum.pumpcomptypeCompressor, pumpcomptypeEnum.pumpcomptypeCompressorMap
                                         TStr = "Only real numbers are allowed for compressor data. Please enter a new value."
