@@ -130,10 +130,13 @@ Partial Friend Class CurveFit_Form
 
             With LST_CurveFitComponents
                 CurveFitIndex = GetCurveFitIndexForType(CType(ParameterIndex, colDataTypeEnum))
-                ' A negative index means the parameter has no entry in the list, so it reads as
+                ' The code -3 reads list item 1, as the setter links head and pressure there. Any
+                ' other negative index means the parameter has no entry in the list, so it reads as
                 ' not selected.
                 If CurveFitIndex >= 0 Then
                     ItemSelectedToFitCurve = .GetItemChecked(CurveFitIndex)
+                ElseIf CurveFitIndex = -3 Then
+                    ItemSelectedToFitCurve = .GetItemChecked(1)
                 Else
                     ItemSelectedToFitCurve = False
                 End If
