@@ -319,9 +319,9 @@ Partial Friend Class CurveFit_Form
                     ' the new text.
                     If UnitsExist(InternalUnitString) Then Me.ColUnits(eventArgs.Col) = InternalUnitString
 
-                    ' The warning fires for a unit change in any column, not only the flow column,
-                    ' as long as a runout flow rate is entered.
-                    If Me.TXT_RunoutFlowRate.Text <> "" Then
+                    ' The warning fires only for a unit change in the flow column, as long as a
+                    ' runout flow rate is entered.
+                    If Me.TXT_RunoutFlowRate.Text <> "" AndAlso Me.ColDataType(eventArgs.Col) = colDataTypeEnum.colDataTypeVolMassFlow Then
                         PressureString = "Warning: The flow rate units changed. The End of Curve Flow Rate value (on Configuration Data tab) may need to be adjusted."
                         ShowMessage(PressureString, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
                     End If
