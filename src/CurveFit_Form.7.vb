@@ -24,8 +24,8 @@ Partial Friend Class CurveFit_Form
 				IMG_Equation.Visible = True
 				For ColNum = 1 To NumDataCols
 					If ColDependantType(ColNum) = colDependantTypeEnum.colDependantY Then
-						' Power fits also record the Polynomial type on each Y column.
-						ColCurveFitConstants(ColNum).CurveFitType = curvefittypeEnums.curvefittypePolynomial
+						' Each Y column records the selected fit type, Polynomial or Power.
+						ColCurveFitConstants(ColNum).CurveFitType = LST_CurveFitType.RENVEVIAListSelectedValue
 					End If
 				Next ColNum
 				Select Case mvarFormUsageType
