@@ -61,7 +61,7 @@ Partial Friend Class CurveFit_Form
         ' The junction's config is turned into a data string and parsed back here, rather than
         ' referenced directly.
         DataString = FormJctObj.JPump.PumpConfig(ConfigNum).BuildData(9999)
-        mvarPumpConfig(ConfigNum).ParseData(DataString, 2, 0, FormJctObj.JPump.JctTypeVerNum, DataStartPos)
+        mvarPumpConfig(mvarNumPumpConfigs).ParseData(DataString, 2, 0, FormJctObj.JPump.JctTypeVerNum, DataStartPos)
 
         ReDim Preserve mvarOriginalConfigIndex(mvarNumPumpConfigs)
         ReDim Preserve mvarConfigRawData(mvarNumPumpConfigs)
@@ -256,7 +256,7 @@ Partial Friend Class CurveFit_Form
                     RPMString = .RPM & " RPM"
                 End If
                 If .ImpellerDia < 0.0! Or .ImpellerDiaUnits = "None" Then
-                    RPMString &= " Unspecified Dia"
+                    RPMString &= " " & UnspecifiedDiaText(mvarCurrentConfig)
                 Else
                     RPMString &= " " & .ImpellerDia & " " & GetCustomDisplayUnit(10, .ImpellerDiaUnits.Trim)
                 End If
@@ -273,6 +273,25 @@ Partial Friend Class CurveFit_Form
             If SelectConfig = True Then TVW_PumpConfigs_ClickEvent(TVW_PumpConfigs, New System.EventArgs)
         End If
     End Sub
+
+    ' Builds the unspecified diameter text for a config, numbered the same way as in BuildConfigTree.
+    Private Function UnspecifiedDiaText(ByVal ConfigIndex As Integer) As String
+        Dim J As Integer
+        Dim FirstIndex As Integer = 0
+        Dim DiaCount As Integer = 0
+        For J = 1 To ConfigIndex
+            If mvarPumpConfig(J).RPM = mvarPumpConfig(ConfigIndex).RPM Then
+                If FirstIndex = 0 Then
+                    FirstIndex = J
+                    If mvarPumpConfig(J).ImpellerDia < 0.0! Or mvarPumpConfig(J).ImpellerDiaUnits = "None" Then DiaCount = 1
+                ElseIf mvarPumpConfig(J).ImpellerDia < 0.0! Or mvarPumpConfig(J).ImpellerDiaUnits = "None" Then
+                    DiaCount += 1
+                End If
+            End If
+        Next J
+        If FirstIndex = ConfigIndex Then Return "Unspecified Dia"
+        Return "Unspecified Dia. " & DiaCount
+    End Function
 
 #End Region
 
@@ -445,7 +464,7 @@ Partial Friend Class CurveFit_Form
                     .AddItem(vbTab & CommonStrings.ToUpperAFT(Junction_Mod.EfficiencyParameterText(PowerType, 0)))
                     TempDataType = 5
                     GridColIndex = GetGridColForDataType(TempDataType)
-                    .RowData(0) = -TempDataType
+                    .RowData(.Rows - 1) = -TempDataType
                     CommonControls.SetGridCellColor(GRD_Constants, System.Drawing.SystemColors.ButtonFace,
                                                    .Rows - 1, .Cols - 1)
 
