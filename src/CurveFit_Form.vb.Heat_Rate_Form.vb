@@ -325,7 +325,7 @@ Partial Friend Class CurveFit_Form
             Next j
 
             'Set up max graph x
-            mvarMaxGraphX = .MaxGraphX
+            mvarMaxGraphX = .HeatRateMaxGraphX
         End With
 
         'Display the constants
@@ -431,7 +431,7 @@ Partial Friend Class CurveFit_Form
                         .HeatRateCurveFitConstant(j) = ColCurveFitConstants(i).ConstVal(j)
                     Next j
                 Case curvefittypeEnums.curvefittypeXYInterpolation
-                    .NumCurveFitConsts = 0
+                    .NumHeatRateCurveFitConsts = 0
             End Select
 
 
