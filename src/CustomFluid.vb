@@ -353,6 +353,7 @@ Friend Class CustomFluid
             ' Reset for each line, because every line is parsed from its first character.
             StartPos = 1
 
+            If EOF(FileHandle) Then Exit For
             DataString = LineInput(FileHandle)
             GetStringData(DataString, StartPos, DBSection, NewCustomName, ErrFlag, True)
 
