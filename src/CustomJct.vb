@@ -255,7 +255,7 @@ Class CustomJct
                 Next J
 
                 'sets jttype
-                mvarInternalType.ParseJctTypeData(curline, tempdatapointer2, CustFlag, True, tempnum, ErrFlag)
+                If Not (mvarInternalType Is Nothing) Then mvarInternalType.ParseJctTypeData(curline, tempdatapointer2, CustFlag, True, tempnum, ErrFlag)
 
                 If DBSourceNum > 0 Then
                     FileClose(ModelDBFileNum)
