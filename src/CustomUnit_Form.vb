@@ -14,6 +14,8 @@ Friend Class CustomUnit_Form
 	
 	Private FormUsage As mvarformusageEnum
 	
+	Private FieldsLoaded As Boolean
+	
 	Private Function AddCustomUnit() As Integer
         'Adds or edits a custom unit.  Returns 0 if unsuccessful.
         '                         Else, returns the unit type index.
@@ -139,10 +141,13 @@ Friend Class CustomUnit_Form
 	
 	''' <summary>
 	''' Activated runs each time the dialog regains focus, not only when first shown, so the fields
-	''' are reloaded from the stored unit every time.
+	''' are loaded from the stored unit only on the first activation after the dialog is shown.
 	''' </summary>
 	Private Sub CustomUnitForm_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 		Dim nIndex As Short
+		
+		If FieldsLoaded Then Exit Sub
+		FieldsLoaded = True
 		
 		If EXE_Mode Then On Error Resume Next
 		
@@ -204,6 +209,7 @@ Friend Class CustomUnit_Form
 	End Sub
 	
 	Private Sub CustomUnitForm_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+		FieldsLoaded = False
 
     End Sub
 	
