@@ -271,7 +271,7 @@ Partial Friend Class DBCreate_Cost_Form
 						CostGroup3NodeKey = CostGroup2NodeKey & "-cfg" & pumpcfg
 						If (FindTreeNodeByNameKey(TVW_Summary, CostGroup3NodeKey) Is Nothing) Then
 							'UPGRADE_WARNING: Couldn't resolve default property of object CostDBIcons. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-							CostGroup4Node = AddNodeToTreeView(TVW_Summary, CostGroup2NodeKey, CostGroup3NodeKey, CostItemTxt, 21, Nothing)
+							CostGroup4Node = AddNodeToTreeView(TVW_Summary, CostGroup2NodeKey, CostGroup3NodeKey, pumpcfg, 21, Nothing)
 						End If
 					End If
 
@@ -732,7 +732,7 @@ Partial Friend Class DBCreate_Cost_Form
                                     If .get_TextMatrix(7, eventArgs.Col) = "NA" Then .set_TextMatrix(7, eventArgs.Col, "")
                                     .set_TextMatrix(12, eventArgs.Col, "NA")
 
-                                    If Not IsValidObjCost(objtypesEnum.objtypeJct, CostPer, ObjCostType, 0) Then
+                                    If Not IsValidObjCost(objtypesEnum.objtypeAddLoss, CostPer, ObjCostType, 0) Then
                                         .set_TextMatrix(8, eventArgs.Col, GetCostPerText(costperEnum.costperItem))
                                         .set_TextMatrix(9, eventArgs.Col, "NA")
                                     End If
@@ -765,7 +765,7 @@ Partial Friend Class DBCreate_Cost_Form
                                     .set_TextMatrix(11, eventArgs.Col, "NA")
                                     If .get_TextMatrix(7, eventArgs.Col) = "NA" Then .set_TextMatrix(7, eventArgs.Col, "")
                                     .set_TextMatrix(12, eventArgs.Col, "NA")
-                                    If Not IsValidObjCost(objtypesEnum.objtypeJct, CostPer, ObjCostType, 0) Then
+                                    If Not IsValidObjCost(objtypesEnum.objtypeAddLoss, CostPer, ObjCostType, 0) Then
                                         .set_TextMatrix(8, eventArgs.Col, GetCostPerText(costperEnum.costperTime))
                                         .set_TextMatrix(9, eventArgs.Col, ComponentData.ParameterData.PreferredUnits(35))
                                     End If
@@ -774,7 +774,7 @@ Partial Friend Class DBCreate_Cost_Form
                                     .set_TextMatrix(11, eventArgs.Col, "NA")
                                     If .get_TextMatrix(7, eventArgs.Col) = "NA" Then .set_TextMatrix(7, eventArgs.Col, "")
                                     .set_TextMatrix(8, eventArgs.Col, GetCostPerText(costperEnum.costperTime))
-                                    If Not IsValidObjCost(objtypesEnum.objtypeJct, CostPer, ObjCostType, 0) Then
+                                    If Not IsValidObjCost(objtypesEnum.objtypeAddLoss, CostPer, ObjCostType, 0) Then
                                         .set_TextMatrix(9, eventArgs.Col, ComponentData.ParameterData.PreferredUnits(35))
                                     End If
                                     If .get_TextMatrix(12, eventArgs.Col) = "NA" Then .set_TextMatrix(12, eventArgs.Col, "(None)")
