@@ -721,6 +721,7 @@ Partial Friend Class DBCreate_Cost_Form
 
         Dim frmExportData As New DBExport_PipeJctForCosts_Form(ExportData)
         frmExportData.ShowDialog()
+        frmExportData.Dispose()
 
     End Sub
 
@@ -771,6 +772,7 @@ Partial Friend Class DBCreate_Cost_Form
 
         Dim frmExportData As New DBExport_PipeJctForCosts_Form(ExportData)
         frmExportData.ShowDialog()
+        frmExportData.Dispose()
 
     End Sub
 
