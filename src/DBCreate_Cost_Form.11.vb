@@ -21,7 +21,9 @@ Partial Friend Class DBCreate_Cost_Form
 		' answer.
 		xlApp.DisplayAlerts = False
 		' The workbook is opened read-only, so the import never writes back to the spreadsheet.
-		Dim xlBooks As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Open(FilePath, ReadOnly:=True)
+		Dim xlBooks As Microsoft.Office.Interop.Excel.Workbook = Nothing
+		Try
+		xlBooks = xlApp.Workbooks.Open(FilePath, ReadOnly:=True)
 		Dim xlSheet As Microsoft.Office.Interop.Excel.Worksheet = CType(xlBooks.Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet)
 
 		' Make sure pipe material cost data is in valid monetary units
@@ -89,7 +91,7 @@ Partial Friend Class DBCreate_Cost_Form
 		' A repeated cost heading stops the import here, before any database change.
 		For ColNum As Integer = 4 To MaterialCostCategories.Length
 			xlCell = xlSheet.Cells(ActiveRow, ColNum)
-			Dim Category As String = xlCell.Value().ToString()
+			Dim Category As String = If(xlCell.Value() Is Nothing, "", xlCell.Value().ToString())
 			Select Case Category
 				Case MaterialCostCategories(3)		'Material cost
 
@@ -227,7 +229,7 @@ Partial Friend Class DBCreate_Cost_Form
 					End Select
 					' Only items on the sheet's measurement basis are updated or removed. Other
 					' items are left as they are.
-					If Not CstItm.costPer = CostPerLength Then Continue For
+					If Not CstItm.costPer = If(CstItm.costType = optobjCostTypeEnum.optobjCostTypeMaintenance, CostPerTimePerLength, CostPerLength) Then Continue For
 					' If the sheet has no column for this cost type, the item is kept unchanged.
 					If xlCol > 0 Then
 						xlCell = xlSheet.Cells(ActiveRow, xlCol)
@@ -244,7 +246,8 @@ Partial Friend Class DBCreate_Cost_Form
 						If Not Single.TryParse(xlCell.Value().ToString(), CstVal) Then Continue For
 						' Update the existing material cost
 						CstItm.costValue = CstVal
-						CstItm.dependentUnits = PipeUnits
+						' Maintenance items hold the time units first and the pipe units second.
+						If CstItm.costType = optobjCostTypeEnum.optobjCostTypeMaintenance Then CstItm.Dependent2Units = PipeUnits Else CstItm.dependentUnits = PipeUnits
 					End If
 				Next Indx
 
@@ -255,7 +258,7 @@ Partial Friend Class DBCreate_Cost_Form
 				Next CstItmIndx
 
 				' Add a new Material cost item
-				If Not HasMat Then
+				If Not HasMat AndAlso MaterialCostCol > 0 Then
 					' A new item is added only when the cell holds a value that parses as a
 					' number.
 					xlCell = xlSheet.Cells(ActiveRow, MaterialCostCol)
@@ -273,7 +276,7 @@ Partial Friend Class DBCreate_Cost_Form
 				End If
 
 				' Add a new Installation cost item
-				If Not HasInst Then
+				If Not HasInst AndAlso InstallCostCol > 0 Then
 					xlCell = xlSheet.Cells(ActiveRow, InstallCostCol)
 					If Not xlCell.Value() Is Nothing Then
 						Dim InstCost As Single
@@ -289,7 +292,7 @@ Partial Friend Class DBCreate_Cost_Form
 				End If
 
 				' Add a new Maintenance cost item
-				If Not HasMaint Then
+				If Not HasMaint AndAlso MaintCostCol > 0 Then
 					xlCell = xlSheet.Cells(ActiveRow, MaintCostCol)
 					If Not xlCell.Value() Is Nothing Then
 						Dim MaintCost As Single
@@ -313,10 +316,10 @@ Partial Friend Class DBCreate_Cost_Form
 			Else
 
 				' Create new pipe material cost group
-				xlCell = xlSheet.Cells(ActiveRow, MaterialCostCol)
+				xlCell = If(MaterialCostCol > 0, xlSheet.Cells(ActiveRow, MaterialCostCol), Nothing)
 				' A new group gets one item for each cost cell that holds a number. Blank or
 				' non-numeric cells add nothing.
-				If Not xlCell.Value() Is Nothing Then
+				If xlCell IsNot Nothing AndAlso Not xlCell.Value() Is Nothing Then
 
 					' Add a new Material cost item
 					Dim MatCost As Single
@@ -331,8 +334,8 @@ Partial Friend Class DBCreate_Cost_Form
 				End If
 
 				' Add a new Installation cost item
-				xlCell = xlSheet.Cells(ActiveRow, InstallCostCol)
-				If Not xlCell.Value() Is Nothing Then
+				xlCell = If(InstallCostCol > 0, xlSheet.Cells(ActiveRow, InstallCostCol), Nothing)
+				If xlCell IsNot Nothing AndAlso Not xlCell.Value() Is Nothing Then
 					Dim InstCost As Single
 					If Single.TryParse(xlCell.Value().ToString(), InstCost) Then
 						Dim argCostSubType4 As String = ""
@@ -345,8 +348,8 @@ Partial Friend Class DBCreate_Cost_Form
 				End If
 
 				' Add a new Maintenance cost item
-				xlCell = xlSheet.Cells(ActiveRow, MaintCostCol)
-				If Not xlCell.Value() Is Nothing Then
+				xlCell = If(MaintCostCol > 0, xlSheet.Cells(ActiveRow, MaintCostCol), Nothing)
+				If xlCell IsNot Nothing AndAlso Not xlCell.Value() Is Nothing Then
 					Dim MaintCost As Single
 					If Single.TryParse(xlCell.Value().ToString(), MaintCost) Then
 						Dim argCostSubType5 As String = ""
@@ -365,6 +368,11 @@ Partial Friend Class DBCreate_Cost_Form
 
 		' Assign the pipe cost data units
 		CMB_MonetaryUnit.RENVEVIAListSetSelectedItem(Units, True)
+		Catch
+			If xlBooks IsNot Nothing Then xlBooks.Close()
+			xlApp.Quit()
+			Throw
+		End Try
 
 		' Close spreadsheet and Excel application
 		xlBooks.Close()
