@@ -11,7 +11,7 @@ Partial Friend Class DBCreate_Cost_Form
     Private Sub ImportJunctionsFromExcel(ByVal FilePath As String)
 
         Dim xlApp As Excel.Application = New Excel.Application
-        Dim xlWorkBook As Excel.Workbook
+        Dim xlWorkBook As Excel.Workbook = Nothing
         Dim xlWorkSheet As Excel.Worksheet
         Dim xlRange As Excel.Range
 
@@ -25,6 +25,8 @@ Partial Friend Class DBCreate_Cost_Form
         ' Keep from showing file replacement information in the background
 
         xlApp.DisplayAlerts = False
+
+        Try
 
         ' Open the file
 
@@ -89,8 +91,9 @@ Partial Friend Class DBCreate_Cost_Form
 
         ' Rejects any cost category that appears more than once. The index scan below keeps only
         ' the last matching column, so a duplicate would silently drop one of the values.
-        For Col = 5 To JunctionCostCategories.Length
+        For Col = 1 To JunctionCostCategories.Length
             xlRange = CType(xlWorkSheet.Cells(Row, Col), Excel.Range)
+            If xlRange.Value Is Nothing Then Continue For
             Select Case xlRange.Value.ToString
                 Case JunctionCostCategories(4)
                     If Material_Found Then
@@ -335,7 +338,7 @@ Partial Friend Class DBCreate_Cost_Form
                 ' MaterialFound is set by any existing material item, even one whose CostPer
                 ' differs from this row's. So a row only adds a material cost when the group has
                 ' none at all, and never adds a second one with another cost-per kind.
-                If Not MaterialFound Then
+                If Not MaterialFound AndAlso MaterialCol > 0 Then
                     xlRange = CType(xlWorkSheet.Cells(Row, MaterialCol), Excel.Range)
                     If xlRange.Value IsNot Nothing Then
                         Dim dblValue As Single
@@ -350,7 +353,7 @@ Partial Friend Class DBCreate_Cost_Form
                     End If
                 End If
 
-                If Not InstallationFound Then
+                If Not InstallationFound AndAlso InstallationCol > 0 Then
                     xlRange = CType(xlWorkSheet.Cells(Row, InstallationCol), Excel.Range)
                     If xlRange.Value IsNot Nothing Then
                         Dim dblValue As Single
@@ -363,7 +366,7 @@ Partial Friend Class DBCreate_Cost_Form
                     End If
                 End If
 
-                If Not MaintenanceFound Then
+                If Not MaintenanceFound AndAlso MaintenanceCol > 0 Then
                     xlRange = CType(xlWorkSheet.Cells(Row, MaintenanceCol), Excel.Range)
                     If xlRange.Value IsNot Nothing Then
                         Dim dblValue As Single
@@ -379,8 +382,8 @@ Partial Friend Class DBCreate_Cost_Form
             Else
                 ' Just add the data
 
-                Dim xlRange2 As Excel.Range = CType(xlWorkSheet.Cells(Row, MaterialCol), Excel.Range)
-                If xlRange2.Value IsNot Nothing Then
+                Dim xlRange2 As Excel.Range = If(MaterialCol > 0, CType(xlWorkSheet.Cells(Row, MaterialCol), Excel.Range), Nothing)
+                If xlRange2 IsNot Nothing AndAlso xlRange2.Value IsNot Nothing Then
                     Dim dblValue As Single
                     If Single.TryParse(xlRange2.Value.ToString, dblValue) Then
                         Dim unitNames_Cost As String = String.Empty
@@ -390,8 +393,8 @@ Partial Friend Class DBCreate_Cost_Form
                     End If
                 End If
 
-                xlRange2 = CType(xlWorkSheet.Cells(Row, InstallationCol), Excel.Range)
-                If xlRange2.Value IsNot Nothing Then
+                xlRange2 = If(InstallationCol > 0, CType(xlWorkSheet.Cells(Row, InstallationCol), Excel.Range), Nothing)
+                If xlRange2 IsNot Nothing AndAlso xlRange2.Value IsNot Nothing Then
                     Dim dblValue As Single
                     If Single.TryParse(xlRange2.Value.ToString, dblValue) Then
                         Dim unitNames_Cost As String = String.Empty
@@ -401,8 +404,8 @@ Partial Friend Class DBCreate_Cost_Form
                     End If
                 End If
 
-                xlRange2 = CType(xlWorkSheet.Cells(Row, MaintenanceCol), Excel.Range)
-                If xlRange2.Value IsNot Nothing Then
+                xlRange2 = If(MaintenanceCol > 0, CType(xlWorkSheet.Cells(Row, MaintenanceCol), Excel.Range), Nothing)
+                If xlRange2 IsNot Nothing AndAlso xlRange2.Value IsNot Nothing Then
                     Dim dblValue As Single
                     If Single.TryParse(xlRange2.Value.ToString, dblValue) Then
                         Dim unitNames_Cost As String = String.Empty
@@ -417,6 +420,12 @@ Partial Friend Class DBCreate_Cost_Form
         ' The form's monetary unit is switched to the sheet's units only after every row has been
         ' processed.
         CMB_MonetaryUnit.RENVEVIAListSetSelectedItem(UnitsName, True)
+
+        Catch
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close()
+            xlApp.Quit()
+            Throw
+        End Try
 
         ' Cleanup
 
