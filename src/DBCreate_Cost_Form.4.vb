@@ -6,7 +6,7 @@ Partial Friend Class DBCreate_Cost_Form
         Dim response As System.Windows.Forms.DialogResult
 
         ' Read-only libraries get no save prompt, only a warning that their edits are lost.
-        If Not CostDBSaved And Not LBL_ReadOnly.Visible Then
+        If (Not CostDBSaved Or ScaleTableGridChanged) And Not LBL_ReadOnly.Visible Then
             response = Common_Mod.ShowMessage("The Cost library has been modified. Do you want to save it?", Global.System.Windows.Forms.MessageBoxButtons.YesNoCancel, Global.System.Windows.Forms.MessageBoxIcon.Exclamation, Me)
             If response = DialogResult.Cancel Then Exit Sub
             If response = DialogResult.Yes Then
@@ -242,6 +242,7 @@ ERROR_HANDLER:
                     GRD_ScaleTable.Text = FormatStandard(InnerDiameter, True)
                 End If
             End If
+            .Dispose()
 
         End With
 
@@ -274,7 +275,7 @@ ERROR_HANDLER:
 
 
 			If CostDBLoaded = True Then
-                ' Unlike closing, this also prompts when only the scale table grid changed.
+                ' This also prompts when only the scale table grid changed.
                 ' Read-only libraries are never offered a save.
                 If (CostDBSaved = False Or ScaleTableGridChanged) And Not LBL_ReadOnly.Visible Then
                     response = Common_Mod.ShowMessage("The Cost library has been modified. Do you want to save it?", Global.System.Windows.Forms.MessageBoxButtons.YesNoCancel, Global.System.Windows.Forms.MessageBoxIcon.Exclamation, Me)
@@ -572,12 +573,14 @@ ERROR_HANDLER:
         RenameForm.ShowDialog(Me)
 
         If RenameForm.DialogResult <> DialogResult.OK Then
+            RenameForm.Dispose()
             Exit Sub
         End If
 
         ' Leading and trailing blanks are dropped. A name that is empty after trimming is rejected
         ' before anything changes.
         NewName = RenameForm.TXT_Name.Text.Trim
+        RenameForm.Dispose()
 
         If EmptyString(NewName) Then
             ErrMsg = "Invalid name. Please enter a different name."
@@ -619,11 +622,11 @@ ERROR_HANDLER:
             For i = 1 To .Rows - 1
                 j = 2
                 ' The base row must hold exactly the text "1" in the multiplier column (2). A
-                ' value such as "1.00" does not match. The first such row with a non-empty cost in
+                ' value such as "1.00" does not match. The first such row with a non-empty, non-zero cost in
                 ' column 3 wins.
                 If .get_TextMatrix(i, j) = "1" Then
                     j = 3
-                    If Not String.IsNullOrEmpty(.get_TextMatrix(i, j)) Then
+                    If Not String.IsNullOrEmpty(.get_TextMatrix(i, j)) AndAlso CSingle(.get_TextMatrix(i, j)) <> 0 Then
                         basecost = CSingle(.get_TextMatrix(i, j))
                         BaseRow = i
                         Exit For
