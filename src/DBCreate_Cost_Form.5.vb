@@ -385,15 +385,18 @@ Partial Friend Class DBCreate_Cost_Form
 			'Continue
 		ElseIf DB_Selector.DialogResult = System.Windows.Forms.DialogResult.Cancel Then 
 			ErrFlag = 2
+			DB_Selector.Dispose()
 			Exit Sub
 		Else
 			ErrFlag = 1
+			DB_Selector.Dispose()
 			Exit Sub
 		End If
 		
 		With DB_Selector
 			FileName = .SelectedDBFilename
 		End With
+		DB_Selector.Dispose()
 		Exit Sub
 	End Sub
 	
