@@ -143,10 +143,10 @@ Partial Friend Class DBCreate_Cost_Form
                     ObjType = GetObjectiveCostTypeFromName(.get_TextMatrix(2, colPos), True)
                     If ObjType = 0 Then AddItem = False
                     tableUsage = GetTableUsageFromText(.get_TextMatrix(6, colPos))
-                    ' The table usage picks the row holding the value: row 7 (Cost) for multiplier
-                    ' and size-scale usage, and row 11 (Multiplier) for flow-scale usage.
+                    ' The table usage picks the row holding the value: row 7 (Cost) for no table,
+                    ' multiplier and size-scale usage, and row 11 (Multiplier) for flow-scale usage.
                     Select Case tableUsage
-                        Case tableUsageEnum.tableUsageMultiplier, tableUsageEnum.tableUsageSizeScale
+                        Case tableUsageEnum.tableUsageNone, tableUsageEnum.tableUsageMultiplier, tableUsageEnum.tableUsageSizeScale
                             firstRow = 7
                         Case tableUsageEnum.tableUsageFlowScale
                             firstRow = 11
@@ -350,7 +350,7 @@ Partial Friend Class DBCreate_Cost_Form
                     If ObjType = 0 Then AddItem = False
                     tableUsage = GetTableUsageFromText(.get_TextMatrix(6, colPos))
                     Select Case tableUsage
-                        Case tableUsageEnum.tableUsageMultiplier, tableUsageEnum.tableUsageSizeScale
+                        Case tableUsageEnum.tableUsageNone, tableUsageEnum.tableUsageMultiplier, tableUsageEnum.tableUsageSizeScale
                             firstRow = 7
                         Case tableUsageEnum.tableUsageFlowScale
                             firstRow = 11
