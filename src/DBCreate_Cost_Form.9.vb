@@ -225,7 +225,7 @@ Partial Friend Class DBCreate_Cost_Form
                 'The original engineering database was not found in the DB_SWTCH table. Prompt for a new one and proceed.
                 PromptForEngDB(EngineeringDBFilename, False, EncryptLoc)
                 'See if the file was canceled.
-                If EncryptLoc > 0 Or EmptyString(EngineeringDBFilename) Then Cursor.Current = Cursors.Default : Exit Sub
+                If EncryptLoc > 0 Or EmptyString(EngineeringDBFilename) Then Cursor.Current = Cursors.Default : FileClose(FileNumber) : Exit Sub
                 'Save info for Description and Filename for the engindex database.
                 LBL_EngineeringFilename.Text = TrimFileName(EngineeringDBFilename, 100)
                 EngDBDescription = DBCustom_Mod.GetDBName(EngineeringDBFilename, False)
@@ -305,8 +305,8 @@ Partial Friend Class DBCreate_Cost_Form
 
             CostDBLoaded = True
             PNL_Info.Visible = False
-            BTN_Save.Enabled = True
-            BTN_SaveAs.Enabled = True
+            BTN_Save.Enabled = Not GlobalFlag
+            BTN_SaveAs.Enabled = Not GlobalFlag
             'Make sure the first tab is in focus.
             TAB_Specs.SelectedTab = TAB_General
             Cursor.Current = Cursors.Default
@@ -479,7 +479,7 @@ Partial Friend Class DBCreate_Cost_Form
                 'The original engineering database was not found in the DB_SWTCH table. Prompt for a new one and proceed.
                 PromptForEngDB(EngineeringDBFilename, False, EncryptLoc)
                 'See if the file was canceled.
-                If EncryptLoc > 0 Or EmptyString(EngineeringDBFilename) Then Cursor.Current = Cursors.Default : Exit Sub
+                If EncryptLoc > 0 Or EmptyString(EngineeringDBFilename) Then Cursor.Current = Cursors.Default : FileClose(FileNum) : Exit Sub
                 'Save info for Description and Filename for the engineering database.
                 LBL_EngineeringFilename.Text = TrimFileName(EngineeringDBFilename, 100)
                 EngDBDescription = DBCustom_Mod.GetDBName(EngineeringDBFilename, False)
@@ -550,8 +550,8 @@ Partial Friend Class DBCreate_Cost_Form
             FileClose(FileNum)
             CostDBLoaded = True
             PNL_Info.Visible = False
-            BTN_Save.Enabled = True
-            BTN_SaveAs.Enabled = True
+            BTN_Save.Enabled = Not GlobalFlag
+            BTN_SaveAs.Enabled = Not GlobalFlag
             'Make sure the first tab is in focus.
             TAB_Specs.SelectedTab = TAB_General
             Cursor.Current = Cursors.Default
