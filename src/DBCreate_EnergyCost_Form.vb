@@ -12,7 +12,8 @@ Partial Friend Class DBCreate_EnergyCost_Form
 	''' </summary>
 	Private CostDBLoaded As Boolean
 	''' <summary>
-	''' True for a library opened from a file. Save then skips the duplicate-description check.
+	''' True for a library opened from a file or connected after saving. Save then skips the
+	''' duplicate-description check.
 	''' </summary>
 	Private CostDBFromFile As Boolean
 	''' <summary>
@@ -67,6 +68,8 @@ Partial Friend Class DBCreate_EnergyCost_Form
 	''' library saved and returns before indexes are rebuilt and the table list is cleared.
 	''' </summary>
 	Private Sub CloseFile()
+		
+		If ScaleTableGridChanged Then CostDBSaved = False
 		
 		If Not CostDBSaved Then
 			Select Case ShowMessage("The Cost library has been modified. Do you want to save it?", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning, Me)
@@ -606,6 +609,7 @@ Partial Friend Class DBCreate_EnergyCost_Form
                 Select Case ShowMessage("Delete all energy costs?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, , MessageBoxDefaultButton.Button2)
                     Case System.Windows.Forms.DialogResult.Yes
                         .Rows = 1
+                        CostDBSaved = False
                 End Select
             End If
         End With
@@ -623,6 +627,7 @@ Partial Friend Class DBCreate_EnergyCost_Form
                 Select Case ShowMessage(msgString.ToString, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, , MessageBoxDefaultButton.Button2)
                     Case System.Windows.Forms.DialogResult.Yes
                         .RemoveItem(.Row)
+                        CostDBSaved = False
                 End Select
             Else
                 msgString.AppendLine("No row is selected for deletion.")
@@ -785,6 +790,7 @@ Partial Friend Class DBCreate_EnergyCost_Form
         End Select
 
         System.Windows.Forms.Cursor.Current = Cursors.Default
+        Cursor = Cursors.Default
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
@@ -797,10 +803,10 @@ Partial Friend Class DBCreate_EnergyCost_Form
         ' while no library was loaded.
         If CostDBLoaded Then
             Call CloseFile()
-            ' The user cancelled or the save failed, so the form goes back to its no-library view.
+            ' The user cancelled or the save failed, so the loaded library stays in view.
             If CostDBSaved = False Then
-                LBL_NoDBMessage.Visible = True
-                PNL_NoDB.Visible = True
+                LBL_NoDBMessage.Visible = False
+                PNL_NoDB.Visible = False
                 Exit Sub
             End If
         End If
@@ -983,6 +989,12 @@ Partial Friend Class DBCreate_EnergyCost_Form
 
         If EmptyString(newName) Then
             Call ShowMessage("Invalid name. Please enter a different name.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
+            Exit Sub
+        End If
+
+        Dim foundIndex As Integer = CostDB.GetScaleTableIndex("", newName)
+        If foundIndex > 0 And foundIndex <> CostDB.GetScaleTableIndex("", oldName) Then
+            Call ShowMessage("That name already exists. Please enter a different name.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
             Exit Sub
         End If
 
@@ -1646,6 +1658,8 @@ Partial Friend Class DBCreate_EnergyCost_Form
                     NewDbType(NumSources) = DatabaseObject.dbcategoryEnum.dbcategoryEnergyCost
 
                     Call AddFilesToDatabaseLib(NumSources, NewDbFile, NewDbDesc, NewDbType, SourcePath, SourceFile)
+                    CostDBFromFile = True
+                    EnableTextBox(TXT_Description, False, False, False)
 
                     ' The new entry is also appended to the in-memory library list, so it is
                     ' available without reloading.
@@ -1787,6 +1801,8 @@ Partial Friend Class DBCreate_EnergyCost_Form
                 NewDbType(NumSources) = DatabaseObject.dbcategoryEnum.dbcategoryEnergyCost
 
                 Call AddFilesToDatabaseLib(NumSources, NewDbFile, NewDbDesc, NewDbType, SourcePath, SourceFile)
+                CostDBFromFile = True
+                EnableTextBox(TXT_Description, False, False, False)
                 NumDatabases = NumDatabases + 1
                 ReDim Preserve DatabaseObj(NumDatabases)
                 DatabaseObj(NumDatabases) = New DatabaseObject()
