@@ -65,9 +65,12 @@ Partial Module DBCustom_Mod
 			' The name is the first comma-separated field; TempCustomIndex is its start position.
 			Call GetStringData(Temp, TempCustomIndex, sep, STRINGDATUM, Dummy, True)
 			If STRINGDATUM = OldComponentName Then
-                ' Keeps the rest of the row from the old name's length on, so everything after the
-                ' name is kept as it was.
-                PrintLine(Fileoutput, NewComponentName & Temp.Substring(Len(OldComponentName)))
+                ' Keeps the rest of the row from the comma after the name field on, so everything
+                ' after the name is kept as it was.
+                Temp = Temp.Trim
+                Dummy = Temp.IndexOf(",", If(Temp.StartsWith(""""), Max(Temp.IndexOf("""", 1), 0), 0))
+                If Dummy < 0 Then Dummy = Temp.Length
+                PrintLine(Fileoutput, NewComponentName & Temp.Substring(Dummy))
 			Else
                 PrintLine(Fileoutput, Temp.Trim)
 			End If 
@@ -468,18 +471,21 @@ SkipDBMergeCST:
 			GoTo DoneReading
 		End If 
 
-        ' The count is written one lower before the rows are read, so it matches only when exactly
-        ' one row has this name.
-        PrintLine(Fileoutput, "Number= " & ToSTR(Num - 1))
+        ' The kept rows are gathered first so the written count matches them.
+        Dim KeptRows As New System.Collections.Generic.List(Of String)
 		For i = 1 To Num
 			Temp = LineInput(Fileinput)
 			TempCustomIndex = 1
 			Call GetStringData(Temp, TempCustomIndex, sep, STRINGDATUM, Dummy, True)
 			' Every row whose first field matches is dropped, not just the first.
 			If STRINGDATUM <> ComponentName Then
-				PrintLine(Fileoutput, Temp.Trim)
+				KeptRows.Add(Temp.Trim)
 			End If 
 		Next i
+		PrintLine(Fileoutput, "Number= " & ToSTR(KeptRows.Count))
+		For Each KeptRow As String In KeptRows
+			PrintLine(Fileoutput, KeptRow)
+		Next KeptRow
 		
 		'Finish reading database
 		Do Until EOF(Fileinput)
@@ -500,10 +506,12 @@ SkipDBMergeCST:
 			TempCustomIndex = GetCustomCompIndex(ComponentName)
 			' Removal moves the last element into the freed slot and shrinks the array, so order
 			' is not kept and any index held for the last element now points here.
-			CustomJctObj(TempCustomIndex) = CustomJctObj(NumCustomJcts)
-			CustomJctObj(NumCustomJcts) = Nothing
-			NumCustomJcts = NumCustomJcts - 1
-			ReDim Preserve CustomJctObj(NumCustomJcts)
+			If TempCustomIndex > 0 Then
+				CustomJctObj(TempCustomIndex) = CustomJctObj(NumCustomJcts)
+				CustomJctObj(NumCustomJcts) = Nothing
+				NumCustomJcts = NumCustomJcts - 1
+				ReDim Preserve CustomJctObj(NumCustomJcts)
+			End If 
 		End If 
 		Exit Sub
 		
