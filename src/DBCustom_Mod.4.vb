@@ -244,7 +244,7 @@ Partial Module DBCustom_Mod
             FilePatern = "*.cst"
         ElseIf Flag = 5 Then
             Title = "Select Energy Cost Library"
-            Filter = "Library (*.ecd)|*.dat|All (*.*)|*.*"
+            Filter = "Library (*.ecd)|*.ecd|All (*.*)|*.*"
             DefaultExt = ".ecd"
             FilePatern = "*.ecd"
         Else
@@ -303,6 +303,7 @@ Partial Module DBCustom_Mod
             FileClose(FileNum)
         Catch ex As Exception
             DBName = ""
+            FileClose(FileNum)
         End Try
 
         Return DBName
@@ -577,7 +578,11 @@ Partial Module DBCustom_Mod
 
     Private Sub ReadCompNames()
 
-        If EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then
+            On Error Resume Next
+        Else
+            On Error GoTo ErrLabel
+        End If
 
         Dim DBIndex As Integer
         Dim CompTypeIndex As Integer
@@ -625,7 +630,11 @@ ErrLabel:
     Private Sub ReadFluidNames()
 
 
-        If EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then
+            On Error Resume Next
+        Else
+            On Error GoTo ErrLabel
+        End If
 
         Dim DBIndex As Integer
         Dim FileNum As Integer
@@ -658,8 +667,10 @@ ErrLabel:
                             ' Records are read only when the count line was also found.
                             If IdentLine = 0 Then
                                 For i = 1 To NumberOfIDs
+                                    Err.Clear()
                                     Input(FileNum, FluidName)
                                     Input(FileNum, FluidType)
+                                    If Err.Number <> 0 Then Exit For
                                     ComponentData.NumCustomFluids = ComponentData.NumCustomFluids + 1
 
                                     ' The array grows by one for each fluid and is used from index
