@@ -78,7 +78,8 @@ Partial Module DBCustom_Mod
 			Next I
 
 		Catch ex As Exception
-
+			Cursor.Current = Cursors.Default
+			Call ShowMessage("Error reading the pipe material list in library file '" & ComponentData.DatabaseObj(SourceNumber).FileName & "'. Only part of the material list was loaded. " & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 		End Try
 
 	End Sub
@@ -377,7 +378,7 @@ ErrHandler:
 
 		Pipe_Mod.GetPipeMST(Material, MSize, MType, CrntMatIndex, CrntSizeIndex, CrntTypeIndex)
 
-		If CrntMatIndex = 0 Then
+		If CrntMatIndex = 0 Or CrntSizeIndex = 0 Or CrntTypeIndex = 0 Then
 			GetMaterialID_Feet = 0
 		Else
 			PipeTypeSched = ComponentData.PipeMaterialList(CrntMatIndex).PipeSize(CrntSizeIndex).PipeType(CrntTypeIndex)
