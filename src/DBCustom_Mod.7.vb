@@ -445,17 +445,17 @@ fferror:
         uDBIndex = GetDBIndex(uDBName)
 
         ' if database file doesn't exist create a blank one
-        If Not FileExists(UserData_FileName) Or uDBIndex = 0 Then
+        If Not FileExists(UserData_FileName) Then
             FileNum2 = FreeFile()
-            ' Opening for Output creates the file when it is missing and empties it when it
-            ' exists, so the copy loop below then finds no header and starts a new section.
+            ' Opening for Output creates the file when it is missing, so the copy loop below
+            ' then finds no header and starts a new section.
             FileOpen(FileNum2, UserData_FileName, OpenMode.Output)
             FileClose(FileNum2)
         End If
         ' A source number already on the object overrides the user database index found above.
         If InsulationObj.DBSourceNum > 0 Then uDBIndex = InsulationObj.DBSourceNum
         FileNum2 = FreeFile()
-        FileOpen(FileNum2, DatabaseObj(uDBIndex).FileName, OpenMode.Input, OpenAccess.Read)
+        FileOpen(FileNum2, If(uDBIndex > 0, DatabaseObj(uDBIndex).FileName, UserData_FileName), OpenMode.Input, OpenAccess.Read)
 
 
         cLine = ""
@@ -520,7 +520,7 @@ fferror:
         FileClose(FileNum2)
 
         ' copy temp file to use file
-        FileCopy(TempFile, DatabaseObj(uDBIndex).FileName)
+        FileCopy(TempFile, If(uDBIndex > 0, DatabaseObj(uDBIndex).FileName, UserData_FileName))
 
         ' kill temp file
         Kill(TempFile)
