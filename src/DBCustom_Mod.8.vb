@@ -386,7 +386,7 @@ DBError:
                     ' names, and any new slots stay empty until they are set to "None" below.
                     ReDim Preserve PumpRawDataFileNames(JctObj(JctIndexArray(i)).JPump.NumConfigs)
                     For cJ = 1 To JctObj(JctIndexArray(i)).JPump.NumConfigs
-                        If CustomJctObj(CustomIndex).IsThereRawData(cJ) Then
+                        If CustomIndex > 0 AndAlso CustomJctObj(CustomIndex).IsThereRawData(cJ) Then
                             RawDataManager.RemoveRawDataReference(JctObj(JctIndexArray(i)).JPump.PumpConfig(cJ).RawDataFileName, JctObj(JctIndexArray(i)).Number, ScenarioMgr.CurrentNumber)
                             JctObj(JctIndexArray(i)).JPump.PumpConfig(cJ).RawDataFileName = CustomJctObj(CustomIndex).RawDataSet(cJ).RefKey
                             With JctObj(JctIndexArray(i))
@@ -440,7 +440,7 @@ DBError:
                     End If
 
                     ' update up any scenarios
-                    If CustomJctObj(CustomIndex).IsThereRawData(1) Then
+                    If CustomIndex > 0 AndAlso CustomJctObj(CustomIndex).IsThereRawData(1) Then
                         JctObj(JctIndexArray(i)).RawDataFileName = CustomJctObj(CustomIndex).RawDataSet(1).RefKey
                         ' Raw data references are refreshed only when the old or the new name is
                         ' something other than "None".
