@@ -182,6 +182,9 @@ Friend Class DBEdit_FittingLoss_Form
                 CMB_SubType.RENVEVIAListAdd(LossItem.AddLossSubType, -1)
                 CMB_SubType.BindEnd()
                 CMB_SubType.SelectedItem = CMB_SubType.RENVEVIAList(0)
+            Else
+                CMB_SubType.BindStart()
+                CMB_SubType.BindEnd()
             End If
             EnableComboBox(CMB_SubType, False, False)
 
@@ -435,7 +438,7 @@ Friend Class DBEdit_FittingLoss_Form
 		If String.IsNullOrEmpty(LossTagString) = True Then Return -1
 		
 		FoundPosition = LossTagString.IndexOf("I") + 1
-		If FoundPosition = -1 Then Return -1
+		If FoundPosition = 0 Then Return -1
 		
 		TagString = RightX(LossTagString, FoundPosition)
 		
@@ -685,10 +688,10 @@ Friend Class DBEdit_FittingLoss_Form
         End If
 
         BTN_New.Enabled = True
-        BTN_Edit.Enabled = True
+        BTN_Edit.Enabled = (WorkingLossIndex > 0)
         BTN_Accept.Enabled = False
         BTN_CancelEdit.Enabled = False
-        BTN_Delete.Enabled = True
+        BTN_Delete.Enabled = (WorkingLossIndex > 0)
 
 	End Sub
 	
@@ -1102,6 +1105,7 @@ Friend Class DBEdit_FittingLoss_Form
 			Exit Sub
 		End Try
 		
+		Try
 		Do Until EOF(nFilePath)
 			'Get a line from the file
             I = I + 1
@@ -1166,6 +1170,12 @@ Friend Class DBEdit_FittingLoss_Form
 
                     Dim ValidGeoOptions As List(Of FittingLossItem.addlossGeometryEnum) = Get_Valid_Geometry_Options_For_Category(.Category)
 
+                    If ComponentDataInput.Length < 7 Then
+                        ErrString = "Line " & ToSTR(I) & ": Missing Fields. Cannot Add"
+                        ErrorCollection.Add(ErrString)
+                        Continue Do
+                    End If
+
                     .Source = FittingLossItem.addlossSourceEnum.addlossSourceUser
                     .AddLossType = ComponentDataInput(1).Trim
                     .AddLossSubType = ComponentDataInput(2).Trim
@@ -1217,6 +1227,11 @@ Friend Class DBEdit_FittingLoss_Form
                             Case lossModelEnum.lossModelKvsDdivfT
                             Case lossModelEnum.lossModelKVariable
                             Case lossModelEnum.lossModelPolynomial
+                            Case lossModelEnum.lossModelKvsD
+                            Case Else
+                                ErrString = "Line " & ToSTR(I) & ": Unknown Model Type - """ & ComponentDataInput(5).Trim & """. Cannot Add"
+                                ErrorCollection.Add(ErrString)
+                                Continue Do
                         End Select
                     End If
 
@@ -1232,8 +1247,10 @@ Friend Class DBEdit_FittingLoss_Form
             End If
         Loop
 		
-		'Close the file
-        FileClose(nFilePath)
+		Finally
+			'Close the file
+			FileClose(nFilePath)
+		End Try
 
         With GenInfoForm
             If ErrorCollection.Count > 0 Then
@@ -1291,6 +1308,7 @@ Friend Class DBEdit_FittingLoss_Form
 		' Nothing is written to the library until the user answers Yes in the log. Answering No
 		' throws away every row that was read.
 		Message_Result = GenInfoForm.ShowDialog(FORMMDI)
+		GenInfoForm.Dispose()
 		
 		'Ask if wanted to add these loss items to the database
 		If Message_Result = DialogResult.Yes Then
@@ -1339,6 +1357,7 @@ Friend Class DBEdit_FittingLoss_Form
                                         ' WorkingLossIndex. BTN_Edit_Click then loads that index.
                                         ' If an edit is already in progress, AfterSelect returns
                                         ' early and the previous WorkingLossIndex is used.
+                                        If WorkingLossIndex > 0 AndAlso ComponentData.AddLossMgr.AddLossItem(WorkingLossIndex).ReadOnly_AddLoss = True Then Exit Sub
                                         BTN_Edit_Click(Nothing, Nothing)
                                         Exit Sub
                                     End If
