@@ -188,6 +188,22 @@ Friend Class DBImport_Material_Form
                 If DialogResult = System.Windows.Forms.DialogResult.No Then Exit Do
             End If
 
+			'Check that the inner pipe OD is smaller than the outer pipe ID
+			If OK And CMB_Geometry.RENVEVIAListSelectedValue = PipeGeomEnum.pipeGeomAnnulus Then
+				NonCylinder1 = CSingle(Field(4), False, False)
+				NonCylinder2 = CSingle(Field(5), False, False)
+				NonCylinder1Units = CMB_DiameterUnits.Text
+				NonCylinder2Units = CMB_DiameterUnits.Text
+				If CalcHydraulicDiameterFeet(NonCylinder1, NonCylinder1Units, NonCylinder2, NonCylinder2Units) <= 0 Then
+					OK = False
+					File_Message.Append("An inner pipe OD that is not smaller than the outer pipe ID was detected in your input file on line ").Append(ToSTR(Friction_File_Index)).Append(". This entry will be discarded. Do you want ").Append(AFTAppName).Append(" to continue reading the file?")
+					Error_String17 = File_Message.ToString
+					DialogResult = ShowMessage(Error_String17, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me)
+					File_Message.Clear()
+					If DialogResult = System.Windows.Forms.DialogResult.No Then Exit Do
+				End If
+			End If
+
 			If OK Then
 				Material_Name = Field(1)
 				Nominal_Size = Field(2)
@@ -249,9 +265,9 @@ Friend Class DBImport_Material_Form
                     ' column layout of the detail rows.
                     SQLQuery = Material_Name & New String(","c, 6)
                     SQLQuery1 = ToSTR(MSTFrictionDataField(0))
-                    SQLQuery1 &= "," & TXT_Description.Text
+                    SQLQuery1 &= "," & Clean_String(TXT_Description.Text, Nothing)
                     SQLQuery1 &= ",1"
-                    SQLQuery1 &= "," & TXT_Description.Text
+                    SQLQuery1 &= "," & Clean_String(TXT_Description.Text, Nothing)
                     SQLQuery1 &= "," & ToSTR(CMB_FrictionModel.RENVEVIAListSelectedValue)
                     SQLQuery1 &= "," & CDecimalWrite(TXT_Roughness.Text)
                     SQLQuery1 &= "," & CMB_RoughnessUnits.Text
