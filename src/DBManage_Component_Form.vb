@@ -118,7 +118,7 @@ Partial Class DBManage_Component_Form
 		
 		With TVW_JunctionTypes
 			
-			Key = CStr(.SelectedNode.Tag)
+			Key = .SelectedNode.Name
 			' Must exit if it is a standard treeview node.
 			If Key.Substring(0, 1) = "X" Then
 				Exit Sub
@@ -190,7 +190,7 @@ Partial Class DBManage_Component_Form
 
         With TVW_JunctionTypes
 
-            Key = CStr(.SelectedNode.Tag)
+            Key = .SelectedNode.Name
             ' Must exit if it is not a custom node.
             If Key.Substring(0, 1) = "X" Then
                 Exit Sub
