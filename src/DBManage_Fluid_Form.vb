@@ -76,13 +76,17 @@ Partial Friend Class DBManage_Fluid_Form
 
             Dim DialogResOk As DialogResult = ChooseTypeForm.ShowDialog()
             System.Windows.Forms.Cursor.Current = PreviousCursor
-            If Not DialogResOk = Windows.Forms.DialogResult.OK Then Exit Sub
+            If Not DialogResOk = Windows.Forms.DialogResult.OK Then
+                ChooseTypeForm.Dispose()
+                Exit Sub
+            End If
 
             CurrentFluidObj = Nothing
             CurrentFluidObj = New Fluid
             If ChooseTypeForm.OptChosen = 1 Then
                 CurrentFluidObj.FluidType = FluidType.bayerSolutionOrMEC
             End If
+            ChooseTypeForm.Dispose()
         Else
             CurrentFluidObj = Nothing
             CurrentFluidObj = New Fluid
@@ -281,6 +285,7 @@ Partial Friend Class DBManage_Fluid_Form
                 End If
             End If
         End With
+        NameForm.Dispose()
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
     Private Sub BTN_Close_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_Close.Click
@@ -704,7 +709,7 @@ Partial Friend Class DBManage_Fluid_Form
         Case fluidPropertyTypeEnum.fluidPropertyPowerLawN
             Select Case CurrentFluidObj.PowerLawNCurveFitType
             Case FluidCurveType.functionLogTemplate
-                FORMQuickGraph.LBL_Text_1.Text = "Function, n (" & CurrentFluidObj.PowerLawKUnits & ") vs. " & XAxisText
+                FORMQuickGraph.LBL_Text_1.Text = "Function, n (" & CurrentFluidObj.PowerLawNUnits & ") vs. " & XAxisText
                 FORMQuickGraph.LBL_Text_2.Text = "n(" & XCoeffLetter & ") = 10^(a + b /" & XCoeffLetter & " + c * Log10(" & XCoeffLetter & ") + d" & XCoeffLetter & " + e" & XCoeffLetter & "^2)"
                 FORMQuickGraph.LBL_Text_3.Text = "a: " & ToSTR(CurrentFluidObj.PowerLawNConstant(0))
                 FORMQuickGraph.LBL_Text_4.Text = "b: " & ToSTR(CurrentFluidObj.PowerLawNConstant(1))
@@ -715,7 +720,7 @@ Partial Friend Class DBManage_Fluid_Form
                     Coeff(index) = CurrentFluidObj.PowerLawNConstant(index)
                 Next
             Case FluidCurveType.polynomialDataType
-                FORMQuickGraph.LBL_Text_1.Text = "Polynomial, n (" & CurrentFluidObj.PowerLawKUnits & ") vs. " & XAxisText
+                FORMQuickGraph.LBL_Text_1.Text = "Polynomial, n (" & CurrentFluidObj.PowerLawNUnits & ") vs. " & XAxisText
                 FORMQuickGraph.LBL_Text_2.Text = "n(" & XCoeffLetter & ") = a + b" & XCoeffLetter & " + c" & XCoeffLetter & "^2 + d" & XCoeffLetter & "^3 + e" & XCoeffLetter & "^4"
                 FORMQuickGraph.LBL_Text_3.Text = "a: " & ToSTR(CurrentFluidObj.PowerLawNConstant(0))
                 FORMQuickGraph.LBL_Text_4.Text = "b: " & ToSTR(CurrentFluidObj.PowerLawNConstant(1))
@@ -737,7 +742,7 @@ Partial Friend Class DBManage_Fluid_Form
             DBOffset = GraphPropertyIndex - 100
             Select Case CurrentFluidObj.EnthalpyCurveFitType
             Case FluidCurveType.polynomialDataType
-                FORMQuickGraph.LBL_Text_1.Text = "Polynomial, YS (" & CurrentFluidObj.EnthalpyUnits & ") vs. " & XAxisText
+                FORMQuickGraph.LBL_Text_1.Text = "Polynomial, h (" & CurrentFluidObj.EnthalpyUnits & ") vs. " & XAxisText
                 FORMQuickGraph.LBL_Text_2.Text = "h(" & XCoeffLetter & ") = a + b" & XCoeffLetter & " + c" & XCoeffLetter & "^2 + d" & XCoeffLetter & "^3 + e" & XCoeffLetter & "^4"
                 FORMQuickGraph.LBL_Text_3.Text = "a: " & ToSTR(CurrentFluidObj.EnthalpyConstant(DBOffset, 0))
                 FORMQuickGraph.LBL_Text_4.Text = "b: " & ToSTR(CurrentFluidObj.EnthalpyConstant(DBOffset, 1))
@@ -748,7 +753,7 @@ Partial Friend Class DBManage_Fluid_Form
                     Coeff(index) = CurrentFluidObj.EnthalpyConstant(DBOffset, index)
                 Next
             Case FluidCurveType.interpolatedDataType
-                FORMQuickGraph.LBL_Text_1.Text = "X-Y Interpolated Data, YS (" & CurrentFluidObj.EnthalpyUnits & ") vs. " & XAxisText
+                FORMQuickGraph.LBL_Text_1.Text = "X-Y Interpolated Data, h (" & CurrentFluidObj.EnthalpyUnits & ") vs. " & XAxisText
                 XValues = CurrentFluidObj.RawDataSet
                 ' Example: GraphPropertyIndex 102 reads raw data column 10.
                 DataColumn = 8 + GraphPropertyIndex - 100 '8 is the first enthalpy curve column
@@ -763,8 +768,8 @@ Partial Friend Class DBManage_Fluid_Form
             DBOffset = GraphPropertyIndex - 200
             Select Case CurrentFluidObj.DensityTableCurveFitType
             Case FluidCurveType.polynomialDataType
-                FORMQuickGraph.LBL_Text_1.Text = "Polynomial, YS (" & CurrentFluidObj.DensityTableUnits & ") vs. " & XAxisText
-                FORMQuickGraph.LBL_Text_2.Text = "h(" & XCoeffLetter & ") = a + b" & XCoeffLetter & " + c" & XCoeffLetter & "^2 + d" & XCoeffLetter & "^3 + e" & XCoeffLetter & "^4"
+                FORMQuickGraph.LBL_Text_1.Text = "Polynomial, Rho (" & CurrentFluidObj.DensityTableUnits & ") vs. " & XAxisText
+                FORMQuickGraph.LBL_Text_2.Text = "Rho(" & XCoeffLetter & ") = a + b" & XCoeffLetter & " + c" & XCoeffLetter & "^2 + d" & XCoeffLetter & "^3 + e" & XCoeffLetter & "^4"
                 FORMQuickGraph.LBL_Text_3.Text = "a: " & ToSTR(CurrentFluidObj.DensityTableConstant(DBOffset, 0))
                 FORMQuickGraph.LBL_Text_4.Text = "b: " & ToSTR(CurrentFluidObj.DensityTableConstant(DBOffset, 1))
                 FORMQuickGraph.LBL_Text_5.Text = "c: " & ToSTR(CurrentFluidObj.DensityTableConstant(DBOffset, 2))
@@ -774,7 +779,7 @@ Partial Friend Class DBManage_Fluid_Form
                     Coeff(index) = CurrentFluidObj.DensityTableConstant(DBOffset, index)
                 Next
             Case FluidCurveType.interpolatedDataType
-                FORMQuickGraph.LBL_Text_1.Text = "X-Y Interpolated Data, YS (" & CurrentFluidObj.DensityTableUnits & ") vs. " & XAxisText
+                FORMQuickGraph.LBL_Text_1.Text = "X-Y Interpolated Data, Rho (" & CurrentFluidObj.DensityTableUnits & ") vs. " & XAxisText
                 XValues = CurrentFluidObj.RawDataSet
                 ' Example: with 3 enthalpy curves, 201 reads column 8 + 3 + 1 = 12. Adding or
                 ' removing enthalpy curves shifts every density column.
@@ -1091,6 +1096,7 @@ Partial Friend Class DBManage_Fluid_Form
             System.Windows.Forms.Cursor.Current = Cursors.Default
             TempString = "Could not find fluid in library."
             Common_Mod.ShowMessage(TempString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
+            LST_Properties.BindEnd()
             Exit Sub
         Else
             ' The combo is rebuilt here for the new fluid before the enthalpy and density curve
