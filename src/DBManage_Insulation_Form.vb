@@ -196,6 +196,7 @@ Friend Class DBManage_Insulation_Form
 
         End If
 
+        General_Textbox_Form.Dispose()
         General_Textbox_Form = Nothing
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
@@ -263,6 +264,12 @@ Friend Class DBManage_Insulation_Form
         With FORMQuickGraph
             .LBL_Text_0.Text = CurrentInsulationObj.Name
             .GRA_Curve.Series.Clear()
+            .LBL_Text_2.Text = ""
+            .LBL_Text_3.Text = ""
+            .LBL_Text_4.Text = ""
+            .LBL_Text_5.Text = ""
+            .LBL_Text_6.Text = ""
+            .LBL_Text_7.Text = ""
             FitType = CurrentInsulationObj.CurveFitType(IND_P)
             sTitle = FluidIndVarText(0, True, 0) & " (" & CurrentInsulationObj.TemperatureUnits & ")"
             Select Case FitType
@@ -271,13 +278,13 @@ Friend Class DBManage_Insulation_Form
                     .LBL_Text_2.Text = GetInsulationPropertyText(IND_P, True) & "(T) = a + bT + cT^2 + dT^3 + eT^4"
                     For ii = 0 To CurrentInsulationObj.NumCurveFitConsts(IND_P) - 1
                         Select Case ii
-                            ' ASCII 97 is 'a', so constant index 3 is labelled 'd'. Only indices 3
-                            ' to 7 set a label here.
-                            Case 3 : .LBL_Text_3.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
-                            Case 4 : .LBL_Text_4.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
-                            Case 5 : .LBL_Text_5.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
-                            Case 6 : .LBL_Text_6.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
-                            Case 7 : .LBL_Text_7.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
+                            ' ASCII 97 is 'a', so constant index 0 is labelled 'a'. Indices 0 to 4
+                            ' set LBL_Text_3 to LBL_Text_7.
+                            Case 0 : .LBL_Text_3.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
+                            Case 1 : .LBL_Text_4.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
+                            Case 2 : .LBL_Text_5.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
+                            Case 3 : .LBL_Text_6.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
+                            Case 4 : .LBL_Text_7.Text = Convert.ToChar(97 + ii) & ": " & ToSTR(CurrentInsulationObj(IND_P, ii))
                         End Select
                         ' PropCurve holds five entries, indices 0 to 4, matching a to e of the
                         ' quartic.
@@ -286,7 +293,7 @@ Friend Class DBManage_Insulation_Form
                 Case CurveFitTypeEnum.CurveFitTypeTable
                     .LBL_Text_1.Text = "X-Y Interpolated Data, " & GetInsulationPropertyText(IND_P, True) & " (" & CurrentInsulationObj.PropertyUnits(IND_P) & ") vs. " & sTitle
                     RDS = CurrentInsulationObj.RawDataSet
-                    X_Ind = IND_P
+                    X_Ind = CurrentInsulationObj.InterpolatedColumn(IND_P)
                 End Select
         End With
 
