@@ -201,8 +201,8 @@ Partial Friend Class DBManage_Material_Form
         ' The deepest selected level is used, the same as in the edit handler.
         If TypeInd > 0 Then
             With ComponentData.PipeMaterialList(MatInd).PipeSize(SizeInd).PipeType(TypeInd)
-                Success = .RemoveFrictionDataSet(DataSet)
                 DataBase_Index = .FrictionSourceDBIndex(FModel_Ind)
+                Success = .RemoveFrictionDataSet(DataSet)
                 If Not Success Then
                     MSG.Append("An unknown error occurred deleting the Friction Data Set: ").Append(DataSet)
                     ShowMessage(MSG.ToString, , MessageBoxIcon.Exclamation, Me)
@@ -223,8 +223,8 @@ Partial Friend Class DBManage_Material_Form
             End With
         ElseIf SizeInd > 0 Then
             With ComponentData.PipeMaterialList(MatInd).PipeSize(SizeInd)
-                Success = .RemoveFrictionDataSet(DataSet)
                 DataBase_Index = .FrictionSourceDBIndex(FModel_Ind)
+                Success = .RemoveFrictionDataSet(DataSet)
                 If Not Success Then
                     MSG.Append("An unknown error occurred deleting the Friction Data Set: ").Append(DataSet)
                     ShowMessage(MSG.ToString, , MessageBoxIcon.Exclamation, Me)
@@ -248,8 +248,8 @@ Partial Friend Class DBManage_Material_Form
             End With
         ElseIf MatInd > 0 Then
             With ComponentData.PipeMaterialList(MatInd)
-                Success = .RemoveFrictionDataSet(DataSet)
                 DataBase_Index = .FrictionSourceDBIndex(FModel_Ind)
+                Success = .RemoveFrictionDataSet(DataSet)
                 If Not Success Then
                     MSG.Append("An unknown error occurred deleting the Friction Data Set: ").Append(DataSet)
                     ShowMessage(MSG.ToString, , MessageBoxIcon.Exclamation, Me)
