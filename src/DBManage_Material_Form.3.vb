@@ -107,7 +107,7 @@ Partial Friend Class DBManage_Material_Form
         End With
 
         ' On cancel, the data and the change flags stay untouched.
-        If DlgResult <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If DlgResult <> Windows.Forms.DialogResult.OK Then EditForm.Dispose() : Exit Sub
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -121,6 +121,7 @@ Partial Friend Class DBManage_Material_Form
             newDatabase = CStr(.CMB_InsulationDatabase.Text)
             NewDescription = Clean_String(.TXT_InsulationDescription.Text)
         End With
+        EditForm.Dispose()
 
         'Update the data
         UnitsIndex = PipeDat.ModifyInsulationDataSet(Description, NewDescription, NewThickness, newUnits, newDatabase)
@@ -300,12 +301,14 @@ Partial Friend Class DBManage_Material_Form
                 SelectMST(.Name)
             End With
         Else
-            ' After a material delete, the first root node is selected and expanded. This needs
-            ' the tree to have at least one node.
-            With TVW_Materials.Nodes.Item(0)
-                .TreeView.SelectedNode = TVW_Materials.Nodes.Item(0)
-                .Expand()
-            End With
+            ' After a material delete, the first root node is selected and expanded. This is
+            ' skipped when the tree has no nodes.
+            If TVW_Materials.Nodes.Count > 0 Then
+                With TVW_Materials.Nodes.Item(0)
+                    .TreeView.SelectedNode = TVW_Materials.Nodes.Item(0)
+                    .Expand()
+                End With
+            End If
         End If
 
         PipeDat = Nothing
