@@ -116,6 +116,7 @@ Partial Friend Class DBManage_Material_Form
                 End If
             End With
         End With
+        frm.Dispose()
     End Sub
 
 
