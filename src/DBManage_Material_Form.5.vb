@@ -123,6 +123,7 @@ Partial Friend Class DBManage_Material_Form
             End If
         End With
         pm = Nothing
+        CommonControls.DisposeControls(MatForm)
 
     End Sub
 
@@ -324,7 +325,7 @@ Partial Friend Class DBManage_Material_Form
         If eventArgs.Modifiers = Keys.Control And eventArgs.KeyCode = Keys.K Then
             Exit Sub
         End If
-        If KeyCode = System.Windows.Forms.Keys.F1 Then KeyCode = 0 'this turns off the help button
+        If KeyCode = System.Windows.Forms.Keys.F1 Then eventArgs.SuppressKeyPress = True 'this turns off the help button
     End Sub
     ''' <summary>
     ''' The form stays hidden while the tree and grid are built and is shown at the end.
