@@ -155,6 +155,7 @@ Partial Friend Class DBManage_Material_Form
                 If .MaterialGeometry > PipeGeomEnum.pipeGeomCylindrical Then 'This is an AIR or GAS Duct.
                     Dim tempstring As String
                     tempstring = "Geometry= " & GeometryText(.MaterialGeometry)
+                    LST_Summary.RENVEVIAListAdd(tempstring)
                 End If
                 LST_Summary.RENVEVIAListAdd("Library= " & DatabaseObj(.MSTSourceDBIndex).Description)
                 LST_Summary.RENVEVIAListAdd("Location= " & DatabaseObj(.MSTSourceDBIndex).FileName)
@@ -196,6 +197,7 @@ Partial Friend Class DBManage_Material_Form
                 If .Geometry > PipeGeomEnum.pipeGeomCylindrical Then 'This is an AIR or GAS Duct.
                     Dim tempstring As String
                     tempstring = "Geometry= " & GeometryText(.Geometry)
+                    LST_Summary.RENVEVIAListAdd(tempstring)
                 End If
                 LST_Summary.RENVEVIAListAdd("Library= " & DatabaseObj(.MSTSourceDBIndex).Description)
                 LST_Summary.RENVEVIAListAdd("Location= " & DatabaseObj(.MSTSourceDBIndex).FileName)
@@ -249,6 +251,7 @@ Partial Friend Class DBManage_Material_Form
             ' The method leaves here, so the data-set lists stay empty, the tree buttons keep
             ' their state, and the data-set and physical property buttons stay disabled as set
             ' above.
+            LST_Summary.BindEnd()
             Exit Sub
         End If
         LST_Summary.BindEnd()
