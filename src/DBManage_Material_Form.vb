@@ -140,8 +140,8 @@ Partial Friend Class DBManage_Material_Form
             dbPipe = PipeMaterialList(MaterialIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
 
             Dim message As String = Nothing
-            ' The read-only check is made here in the type branch; the rename branch below has no
-            ' such check.
+            ' The read-only check is made here in the type branch; the rename branch below makes
+            ' its own check.
             If DatabaseObj(dbPipe.MSTSourceDBIndex).DBReadOnly Then
                 message = "This is a read-only library and cannot be edited."
             End If
@@ -243,6 +243,7 @@ Partial Friend Class DBManage_Material_Form
                     DBChanged = True
                 End If
             End With
+            PipeEditbox.Dispose()
             ' The list is refreshed whether or not the dialog returned OK.
             LoadMaterialInListView(New TreeViewEventArgs((TVW_Materials.SelectedNode)))
 
@@ -255,6 +256,11 @@ Partial Friend Class DBManage_Material_Form
             ElseIf MaterialIndex > 0 Then
                 dbPipe = PipeMaterialList(MaterialIndex)
                 dbLabel = "New Material Name"
+            End If
+
+            If DatabaseObj(dbPipe.MSTSourceDBIndex).DBReadOnly Then
+                Common_Mod.ShowMessage("This is a read-only library and cannot be edited.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
+                Exit Sub
             End If
 
             Dim RenamePipeMaterial_Form As New General_Textbox_Form
@@ -272,6 +278,7 @@ Partial Friend Class DBManage_Material_Form
                     DBChanged = True
                 End If
             End With
+            RenamePipeMaterial_Form.Dispose()
 
         Else
             ' Nothing usable is selected, so the dialog is never shown and nothing is recorded.
