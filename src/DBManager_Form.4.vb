@@ -320,6 +320,9 @@ Partial Friend Class DBManager_Form
                     ReDim Preserve CostDBEngLinkFilename(NumCostDBs)
                     ReDim Preserve CostDBEngLinkDesc(NumCostDBs)
                     ReDim Preserve CostDBSourceType(NumCostDBs)
+                    For i = 0 To ParentNode.Nodes.Count - 1
+                        If ParentNode.Nodes.Item(i).Tag > DBCode Then ParentNode.Nodes.Item(i).Tag = ParentNode.Nodes.Item(i).Tag - 1
+                    Next
                 End If
                 Call RemoveDatabaseObject(ChildDBName)
                 ChildNode.Remove()
