@@ -475,7 +475,13 @@ Partial Friend Class DBManager_Form
                         ChangeFileNum = FreeFile()
                         FileOpen(ChangeFileNum, ChangeFileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
                         Call FindHeading(ChangeFileNum, TargetHeader, ItemIndex, True, False) 'Find target file section heading
-                        If ItemIndex <> 0 Then Exit Sub
+                        If ItemIndex <> 0 Then
+                            FileClose(ChangeFileNum)
+                            FileClose(TargetFileNum)
+                            FileClose(TempFileNum)
+                            Kill(TempFileName)
+                            Exit Sub
+                        End If
                         PrintLine(TempFileNum, TargetHeader)
                         ' The section body ends at the first empty line or at the next line
                         ' starting with "[". The empty check must come first because Substring(0,
@@ -523,10 +529,6 @@ Partial Friend Class DBManager_Form
                                     Exit Do
                                 End If
                             Loop
-                        End If
-
-                        If Not String.IsNullOrEmpty(LineIn) Then
-                            If LineIn.Substring(0, 1) = "[" Then PrintLine(TempFileNum, LineIn)
                         End If
 
 
