@@ -159,8 +159,8 @@ Partial Friend Class DBManager_Form
 			If NewDBName = "Kbase Cost Information" Then
 				
 				NClicks = DatabaseObject.dbcategoryEnum.dbcategoryKBaseCostData
-				' Index -1 marks the Kbase entry, but only a positive Index is connected below, so
-				' this entry is built and then not passed to SetNewConnectedDB.
+				' Index -1 marks the Kbase entry, which is connected below like any other found
+				' entry.
 				Index = -1
 				Line = "0"
 				Line = Line & "," & "Kbase Cost Information"
@@ -181,7 +181,7 @@ Partial Friend Class DBManager_Form
 			
 		End If
 		
-		If Index > 0 Then
+		If Index <> 0 Then
 			
 			Call SetNewConnectedDB(Line, fname)
 			
@@ -479,6 +479,7 @@ Partial Friend Class DBManager_Form
 						Cursor.Current = Cursors.WaitCursor
 						fnum = FreeFile
 						FileOpen(fnum, DBFilename, OpenMode.Input, , OpenShare.Shared)
+						Try
 						
 						'Use the first engineering database to read from
 						Select Case i
@@ -560,7 +561,9 @@ Partial Friend Class DBManager_Form
 						
 						' The file is closed for every opened database, including when no Case
 						' matches i.
-						FileClose(fnum)
+						Finally
+							FileClose(fnum)
+						End Try
 						
 					End If
 					
