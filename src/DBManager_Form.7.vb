@@ -210,6 +210,7 @@ Partial Friend Class DBManager_Form
 
 	Private Sub OPT_SourceDBType_CurrentModel_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_SourceDBType_CurrentModel.CheckedChanged
 		'Invokes letting the user know the current model is not saved
+		If Not OPT_SourceDBType_CurrentModel.Checked Then Exit Sub
 		BTN_SelectSourceDB.Enabled = False
 		Cursor.Current = Cursors.WaitCursor
 		Dim S As String
@@ -391,6 +392,7 @@ Partial Friend Class DBManager_Form
 		' Energy-cost databases and the pipe-material header also resolve to 0 here, so no content
 		' is shown for them.
 		If Index = 0 Then
+			ShowContentForm.Dispose()
 			Exit Sub
 		ElseIf Index > 0 Then
 			SelectedDBFileName = EngDBFilename(Index)
@@ -401,6 +403,7 @@ Partial Friend Class DBManager_Form
 		Call ShowContentForm.ShowPredefinedFile(Me, SelectedDBFileName, DBObjectName)
 
 		ShowContentForm.ShowDialog(Me)
+		ShowContentForm.Dispose()
 		Cursor.Current = Cursors.Default
 	End Sub
 
@@ -584,6 +587,7 @@ Partial Friend Class DBManager_Form
 
 		'Need to Add selected DBs
 		If Form.DialogResult <> DialogResult.OK Then
+			Form.Dispose()
 			Exit Sub
 		End If
 
@@ -623,6 +627,7 @@ Partial Friend Class DBManager_Form
 			End If
 		Next
 
+		Form.Dispose()
 		Form = Nothing
 
 	End Sub
