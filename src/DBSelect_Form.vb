@@ -148,7 +148,9 @@ Friend Class DBSelect_Form
 		BTN_Select.Enabled = LST_Databases.SelectedIndex >= 0
 	End Sub
 	Private Sub LST_Databases_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Databases.DoubleClick
-		BTN_Select_Click(BTN_Select, New System.EventArgs())
+		If LST_Databases.SelectedIndex >= 0 Then
+			BTN_Select_Click(BTN_Select, New System.EventArgs())
+		End If
 	End Sub
 
 	Friend Sub LoadDBList()
