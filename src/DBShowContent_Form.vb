@@ -41,11 +41,11 @@ Friend Class DBShowContent_Form
         Me.BTN_Select.Visible = False
         With Me.LBL_DBFileName
             .Left = Me.BTN_Select.Left
-            .Width = Me.Width - 2 * Me.Left
+            .Width = Me.ClientSize.Width - 2 * Me.BTN_Select.Left
         End With
         With Me.LBL_DBName
             .Left = Me.BTN_Select.Left
-            .Width = Me.Width - 2 * Me.Left
+            .Width = Me.ClientSize.Width - 2 * Me.BTN_Select.Left
         End With
 
         ' An empty library gets a placeholder line. Clearing the selection keeps that line from
@@ -84,9 +84,11 @@ Friend Class DBShowContent_Form
             ' On cancel, the current library and lists stay as they were.
             If .DialogResult = System.Windows.Forms.DialogResult.OK Then
             Else
+                .Dispose()
                 Exit Sub
             End If
             CurrentFileName = .SelectedDBFilename
+            .Dispose()
         End With
 
         LBL_DBFileName.Text = TrimFileName(CurrentFileName, 50)
