@@ -242,8 +242,9 @@ Friend Class DBVerify_Form
         Call QuateBex(HelpEnum.Database_Verification_Window).OpenHelpFile()
     End Sub
     ''' <summary>
-    ''' The first pass applies Disconnect at once and groups Update and Add rows by custom name, so
-    ''' each library entry is looked up once. The second pass runs after the dialog closes.
+    ''' The first pass groups Update and Add rows by custom name, so each library entry is looked
+    ''' up once. Disconnect is applied after the confirm prompt. The second pass runs after the
+    ''' dialog closes.
     ''' </summary>
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
         If EXE_Mode Then On Error Resume Next
@@ -276,8 +277,6 @@ Friend Class DBVerify_Form
                 JctIndex = CType(.RowData(J), Integer)
                 Select Case NewAction
                     Case ActionEnum.actionDisconnect
-                        JctObj(JctIndex).CustomName = "None"
-                        JctObj(JctIndex).CustomJctStatusFlag = customjctstatusEnum.customjctstatusOK
                         ActionFlag = True
 
                     Case ActionEnum.actionKeepName
@@ -325,6 +324,16 @@ Friend Class DBVerify_Form
             Call ClearOutputWindows(CancelClick, True, False, False, False)
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         End If
+
+        With GRD_Objects
+            For J = 1 To .Rows - 1
+                If GetActionFromText(.TextMatrix(J, gridcolEnum.gridcolAction)) = ActionEnum.actionDisconnect Then
+                    JctIndex = CType(.RowData(J), Integer)
+                    JctObj(JctIndex).CustomName = "None"
+                    JctObj(JctIndex).CustomJctStatusFlag = customjctstatusEnum.customjctstatusOK
+                End If
+            Next J
+        End With
 
         ' DoEvents lets the closed form repaint away before the library work below.
         Me.Close()
