@@ -243,7 +243,7 @@ Partial Module SolveMod
         ' decide where an outline group and its top border start.
         For iRow = 1 To numScenAndPipeJctRows
             ' The first row of each block starts a new number.
-            If iRow Mod MSOutputNumScenarios = 1 Then
+            If (iRow - 1) Mod MSOutputNumScenarios = 0 Then
                 scenIndexRowRef = scenIndexRowRef + 1
             End If
             ScenIndexForRow(iRow) = scenIndexRowRef
