@@ -429,7 +429,7 @@ Friend Class DatabaseObject
 
         ' Field 9 is the multiplier count, followed by the multipliers. Field 11 is the trailing
         ' count, which BuildDBString always writes as 0.
-        If mvarDBCategory = dbcategoryEnum.dbcategoryCost Then
+        If mvarDBCategory = dbcategoryEnum.dbcategoryCost Or mvarDBCategory = dbcategoryEnum.dbcategoryMeansCostData Or mvarDBCategory = dbcategoryEnum.dbcategoryKBaseCostData Then
             FieldCount = 9
             Do While FieldCount <= 9
 
