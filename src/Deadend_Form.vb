@@ -827,7 +827,7 @@ Friend Class Deadend_Form
         If Not Me.LoadFlag And CMB_CustomList.Text = "What is this?" Then
             QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             Me.LoadFlag = True
-            Call LoadCustomData(Me.CMB_CustomList, 5)
+            Call LoadCustomData(Me.CMB_CustomList, 11)
             Me.LoadFlag = False
             Exit Sub
         End If
