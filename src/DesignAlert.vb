@@ -62,9 +62,9 @@ Friend Class DesignAlert
                     Case ComponentData.objtypesEnum.objtypePipe
                         Select Case Parameter
                             Case ComponentData.PipeOutputParams_HeaderOnly.FlowRate_lbm_s
-                                ParamValToCheck = Units_Mod.Convert_To_CFS(Units) * Value * GlobalDeclarations.PipeObj(ObjIndexArray(I)).rho
-                            Case ComponentData.PipeOutputParams_HeaderOnly.FlowRate_cfs
                                 ParamValToCheck = Units_Mod.Convert_To_lbm_s(Units, ObjIndexArray(I)) * Value
+                            Case ComponentData.PipeOutputParams_HeaderOnly.FlowRate_cfs
+                                ParamValToCheck = Units_Mod.Convert_To_CFS(Units) * Value * GlobalDeclarations.PipeObj(ObjIndexArray(I)).rho
                             Case ComponentData.PipeOutputParams_HeaderOnly.Velocity
                                 ' The velocity limit is turned into a mass flow, velocity times
                                 ' density times reduced area. Example: 10 ft/s * 62.4 lbm/ft3 *
@@ -113,13 +113,14 @@ Friend Class DesignAlert
                                 If Workspace_Mod.SlurryMode = slurrymodeEnum.slurrymodeSettling Then
                                     ParamValToCheck = Value
                                 End If
-                            ' VB Select Case has no fall-through, so the Kelvin group assigns
-                            ' nothing and the value stays as it was.
+                            ' VB Select Case has no fall-through, so the Kelvin group does its
+                            ' own conversion.
                             Case ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Avg,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Max,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Max_W,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Min,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Min_W
+                                ParamValToCheck = ConvertTemperature(Value, Units, "deg. R")
                             Case ComponentData.PipeOutputParams_HeaderOnly.Temp_F_Avg,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_F_Max,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_F_Max_W,
@@ -143,7 +144,7 @@ Friend Class DesignAlert
                         NewDAParamHitRecord.ParameterConvertedForChecking = ParamValToCheck
                     Case ComponentData.objtypesEnum.objtypeJct
                         Select Case Parameter
-                            Case ComponentData.jctOutputParams_HeaderOnly.psia_Inlet, ComponentData.jctOutputParams_HeaderOnly.psia_Outlet
+                            Case ComponentData.jctOutputParams_HeaderOnly.psia_Inlet, ComponentData.jctOutputParams_HeaderOnly.psig_Inlet
                                 If Units_Mod.IsGagePress(Units) = True Then
                                     Dim LocalPIsGage As Single
                                     ' Inlet gage limits use the ambient at junction elevation 1.
@@ -153,7 +154,7 @@ Friend Class DesignAlert
                                 Else
                                     ParamValToCheck = ConvertPressure(Value, Units, "psia")
                                 End If
-                            Case ComponentData.jctOutputParams_HeaderOnly.psig_Inlet, ComponentData.jctOutputParams_HeaderOnly.psig_Outlet
+                            Case ComponentData.jctOutputParams_HeaderOnly.psia_Outlet, ComponentData.jctOutputParams_HeaderOnly.psig_Outlet
                                 If Units_Mod.IsGagePress(Units) = True Then
                                     Dim LocalPIsGage As Single
                                     LocalPIsGage = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, GlobalDeclarations.JctObj(ObjIndexArray(I)).JctElevation(2))
@@ -448,13 +449,17 @@ Friend Class DesignAlert
 
         If CommonStrings.UnitsExist(Units) Then
             Dim T As Integer
-            ' The unit tables are read with the absolute parameter value, so negative pipe
-            ' parameters use the pipe table entry at that index.
+            ' The unit tables are read with the absolute parameter value, and negative pipe
+            ' parameters use the slurry table entry at that index.
             T = System.Math.Abs(Parameter)
             Dim TempCustomUnit As String
             Select Case ObjType
                 Case ComponentData.objtypesEnum.objtypePipe
-                    TempCustomUnit = GetCustomDisplayUnit(ComponentData.PipeOutputParams(T).UnitType, Units)
+                    If Parameter < 0 Then
+                        TempCustomUnit = GetCustomDisplayUnit(ComponentData.SlurryOutputParams(T).UnitType, Units)
+                    Else
+                        TempCustomUnit = GetCustomDisplayUnit(ComponentData.PipeOutputParams(T).UnitType, Units)
+                    End If
                 Case ComponentData.objtypesEnum.objtypeJct
                     TempCustomUnit = GetCustomDisplayUnit(ComponentData.JctOutputParams(T).UnitType, Units)
                 Case ComponentData.objtypesEnum.objtypePumpSummary
@@ -562,8 +567,8 @@ Friend Class DesignAlert
         Dim TempSingle As Single
         Dim TempErrFlag As Integer
 
-        ' Keeps the flag from before any read, so a blank units field can be accepted without
-        ' error.
+        ' Keeps the flag from before the units read, so a blank units field can be accepted
+        ' without error.
         TempErrFlag = ErrFlag
 
         ModelFileRead_Mod.GetIntegerData(DataString, IPos, SepType, TempInteger, ErrFlag)
@@ -573,13 +578,14 @@ Friend Class DesignAlert
         ModelFileRead_Mod.GetSingleData(DataString, IPos, SepType, TempSingle, ErrFlag)
         Value = TempSingle
         Dim TempString As String
+        TempErrFlag = ErrFlag
         ModelFileRead_Mod.GetStringData(DataString, IPos, SepType, TempString, ErrFlag, True) 'would like to be able
         'to prevent the blank units....doesn't exist with blank....
         If TempString Is Nothing Then 'issue is that it won't give me an error
             'message
             Units = "None"
-            ' Blank or missing units become "None" and the flag is put back to its value on entry,
-            ' before all four reads.
+            ' Blank or missing units become "None" and the flag is put back to its value from
+            ' before the units read.
             ErrFlag = TempErrFlag
         ElseIf TempString.Length = 0 Then
             Units = "None"
