@@ -149,11 +149,13 @@ Friend Class DesignAlertGroup
             For DACounter = 1 To .NumDesignAlertParams
                 With .DesignAlertParam(DACounter)
                     AddDAParameter(.Parameter, .MinMax, .Value, .Units)
-                    ' This assignment must come after AddDAParameter, which resets the hit status
-                    ' of every parameter; it puts back the source parameter's hit status in place
-                    ' of the reset one.
-                    DesignAlertParam(NumDesignAlertParams).DAHitStatusDict = .DAHitStatusDict
                 End With
+            Next DACounter
+            For DACounter = 1 To .NumDesignAlertParams
+                ' This assignment must come after every AddDAParameter call, each of which resets
+                ' the hit status of every parameter; it puts back the source parameter's hit
+                ' status in place of the reset one.
+                DesignAlertParam(DACounter).DAHitStatusDict = .DesignAlertParam(DACounter).DAHitStatusDict
             Next DACounter
             ' Replaces this group's object list entirely, since CopyObjectListTo clears the target
             ' first.
