@@ -200,10 +200,13 @@ Friend Class DesignAlertMgr_Cls
             LocalTreeView.Nodes.Clear()
             ' The image list is attached only on a full rebuild. A partial update relies on the
             ' list attached earlier.
+            Dim OldImageList As Windows.Forms.ImageList = LocalTreeView.ImageList
             LocalTreeView.ImageList = LocalImageList
+            If OldImageList IsNot Nothing AndAlso OldImageList IsNot LocalImageList Then OldImageList.Dispose()
             StartIndex = 1
             EndIndex = NumDesignAlertSets
         Else
+            LocalImageList.Dispose()
             StartIndex = UpdateOnlySetIndex
             EndIndex = UpdateOnlySetIndex
         End If
