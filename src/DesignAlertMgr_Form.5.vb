@@ -35,7 +35,13 @@ Partial Class DesignAlertMgr_Form
             'Add this one to param array and update the node
             tempNewDA.Units = CMB_DAUnits.Text.Trim
             ' An empty value box stores 0 rather than leaving the old value.
-            If TXT_DAValue.Text.Length > 0 Then tempNewDA.Value = CSng(TXT_DAValue.Text) Else tempNewDA.Value = 0
+            ' Text that is not a number leaves the old value.
+            If TXT_DAValue.Text.Length > 0 Then
+                Dim parsedValue As Single
+                If Single.TryParse(TXT_DAValue.Text, parsedValue) Then tempNewDA.Value = parsedValue
+            Else
+                tempNewDA.Value = 0
+            End If
 
             ' Only the first parameter (index 1) of a group is edited here. It is written to both
             ' the form copy and the manager's group at CurrentDASetIndex.
