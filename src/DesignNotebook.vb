@@ -201,7 +201,7 @@ Public Class DesignNotebook
 					jctCommon.InitializeJctType(groupKVP.Key)
 					headerText = Me.GetHeaderTextForDBType(CType(iDBType, DatabaseType), True, jctCommon)
 					StreamWriter.WriteLine(headerText)
-					StreamWriter.WriteLine("Number = " & Me.NotebookLibraryCountDict(CInt(iDBType)))
+					StreamWriter.WriteLine("Number = " & groupKVP.Value.Count)
 				End If
 
 				For Each libraryKVP In groupKVP.Value
@@ -563,9 +563,12 @@ Public Class DesignNotebook
 					Next
 				End With
 			Case Else
-				If GlobalDeclarations.JctObj(JctIndex).RawDataFileName <> "None" Then
-					strData = strData & ToSTR(1)
+				rdfi = 0
+				If GlobalDeclarations.JctObj(JctIndex).RawDataFileName <> "None" AndAlso Not EmptyString(GlobalDeclarations.JctObj(JctIndex).RawDataFileName) Then
 					rdfi = ComponentData.RawDataManager.GetDataSetIndex(GlobalDeclarations.JctObj(JctIndex).RawDataFileName)
+				End If
+				If rdfi > 0 Then
+					strData = strData & ToSTR(1)
 					strData = strData & ComponentData.RawDataManager(rdfi).BuildDataSetData(True)
 				Else
 					strData = strData & ToSTR(0)
