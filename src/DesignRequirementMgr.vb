@@ -1583,6 +1583,7 @@ Friend Class DesignRequirementMgr
                 End If
 
             Else
+                ErrFlag = -1
                 GoTo File_Read_Error
 
             End If
@@ -2060,6 +2061,8 @@ File_Read_Error:
                 ptrJctConstSets = Nothing
 
         End Select
+
+        LocalTreeView.Visible = True
 
 
     End Sub
