@@ -17,7 +17,7 @@ Public Class DetailedTeeCheck_Form
     Public Sub LoadData()
         Call FillTeeGrid()
         Dim JctIndex As Integer = JctIndexFromTag(CInteger(GRD_Tees.TextMatrix(GRD_Tees.Row, 0)))
-        Dim JctIndex_Main As Integer = JctIndexFromTag(JctIndex)
+        Dim JctIndex_Main As Integer = JctIndex
         PIC_Diagram.Image = GetArrangementDiagram(JctIndex_Main, JctObj(JctIndex_Main).JTeeWye.TYType)
     End Sub
     Public Sub FillTeeGrid()
@@ -123,6 +123,9 @@ Public Class DetailedTeeCheck_Form
 
             ' Removes icons from an earlier click so FoundCount, which starts at 0, matches each
             ' new icon's position in Controls.
+            For i% = .Controls.Count - 1 To 0 Step -1
+                If TypeOf .Controls(i%) Is PictureBox Then .Controls(i%).Dispose()
+            Next
             .Controls.Clear()
 
             For RowCursor = 1 To .Rows - 1
@@ -166,12 +169,13 @@ Public Class DetailedTeeCheck_Form
                             Dim newTT As New ToolTip
                             newPic.Width = 16
                             newPic.Height = 16
-                            newPic.Top = .RowPos(RowCursor) + GRD_Tees.Top + 1
+                            newPic.Top = .RowPos(RowCursor) + 1
                             ' The icon sits 22 px in from the right edge of the Tee Number cell.
                             newPic.Left = .ColPos(0) + .ColWidth(0) - 22
                             newPic.Image = My.Resources.aft16_AnalysisSetup_Undefined
                             newPic.BackColor = SystemColors.Control
                             newTT.SetToolTip(newPic, "Could not determine a valid arrangement configuration for this Tee based on the Workspace")
+                            AddHandler newPic.Disposed, Sub() newTT.Dispose()
                             .Controls.Add(newPic)
                             ' Controls was emptied above and each icon is added at the end, so
                             ' index FoundCount is always the picture just added.
@@ -288,17 +292,17 @@ Public Class DetailedTeeCheck_Form
         ' has a flipped image. Any other type draws no base.
         Select Case TeeType
             Case 0
-                TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_Sharp_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
+                DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_Sharp_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
             Case 1
-                TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_Round_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
+                DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_Round_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
             Case 2
                 If DiagramFlip Then
-                    TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_AreaChange_Flip_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
+                    DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_AreaChange_Flip_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
                 Else
-                    TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_AreaChange_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
+                    DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_AreaChange_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
                 End If
             Case 3
-                TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_Wye_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
+                DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_Wye_Base, New Size(192, 192), InterpolationMode.HighQualityBicubic, True), New Point(0, 0))
         End Select
 
         ' Undoes the turn, so the letter images below are drawn upright. Their positions come from
@@ -514,14 +518,14 @@ Public Class DetailedTeeCheck_Form
                 End If
         End Select
 
-        TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_A, New Size(15, 21), InterpolationMode.HighQualityBicubic, True), P_a)
-        TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_B, New Size(17, 30), InterpolationMode.HighQualityBicubic, True), P_b)
-        TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_C, New Size(15, 21), InterpolationMode.HighQualityBicubic, True), P_c)
+        DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_A, New Size(15, 21), InterpolationMode.HighQualityBicubic, True), P_a)
+        DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_B, New Size(17, 30), InterpolationMode.HighQualityBicubic, True), P_b)
+        DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_C, New Size(15, 21), InterpolationMode.HighQualityBicubic, True), P_c)
         ' Only round tees get the curve caption, so P_text is only set for type 1.
-        If TeeType = 1 Then TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_Curve_Text, New Size(57, 48), InterpolationMode.HighQualityBicubic, True), P_text)
+        If TeeType = 1 Then DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_Curve_Text, New Size(57, 48), InterpolationMode.HighQualityBicubic, True), P_text)
 
         'Second round with Beta
-        TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_Alpha, New Size(21, 21), InterpolationMode.HighQualityBicubic, True), P_alpha)
+        DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_Alpha, New Size(21, 21), InterpolationMode.HighQualityBicubic, True), P_alpha)
         ' Only the angle image turns, about a point 15 px right of and below P_angle. For example
         ' (77, 3) turns about (92, 18). It is the last image drawn, so the transform is not reset.
         If RotateBetaLocation Then
@@ -529,11 +533,17 @@ Public Class DetailedTeeCheck_Form
             TeeUpdateGraphic.RotateTransform(RotateBetaAngle)
             TeeUpdateGraphic.TranslateTransform(-15 - P_angle.X, -15 - P_angle.Y)
         End If
-        TeeUpdateGraphic.DrawImage(ResizeImage(My.Resources.Tee_Angle, New Size(46, 46), InterpolationMode.HighQualityBicubic, True), P_angle)
+        DrawTempImage(TeeUpdateGraphic, ResizeImage(My.Resources.Tee_Angle, New Size(46, 46), InterpolationMode.HighQualityBicubic, True), P_angle)
 
 
+        TeeUpdateGraphic.Dispose()
         GetArrangementDiagram = TeeArrangementUpdatedImage
     End Function
+
+    Private Sub DrawTempImage(TargetGraphic As Drawing.Graphics, TempImage As Drawing.Image, Location As Point)
+        TargetGraphic.DrawImage(TempImage, Location)
+        TempImage.Dispose()
+    End Sub
 
     Private Sub GRD_Tees_MouseUp(sender As Object, e As MouseEventArgs) Handles GRD_Tees.MouseUp
         ' Makes Row match the selection before the tee number is read from it.
@@ -544,7 +554,9 @@ Public Class DetailedTeeCheck_Form
         ' Overwrites DiagramRotation and DiagramFlip with the values for this tee, so the diagram
         ' matches the selected row.
         DetermineTeeWyeAutoArrangement(JctIndex, PipeArray, DiagramRotation, DiagramFlip, OrderSwap, False)
+        Dim OldImage As Drawing.Image = PIC_Diagram.Image
         PIC_Diagram.Image = GetArrangementDiagram(JctIndex, JctObj(JctIndex).JTeeWye.TYType)
+        If OldImage IsNot Nothing Then OldImage.Dispose()
     End Sub
 
     Private Sub GRD_Tees_KeyUp(sender As Object, e As KeyEventArgs) Handles GRD_Tees.KeyUp
@@ -554,6 +566,8 @@ Public Class DetailedTeeCheck_Form
         Dim PipeArray As New List(Of Integer)
         Dim OrderSwap As Integer = 0
         DetermineTeeWyeAutoArrangement(JctIndex, PipeArray, DiagramRotation, DiagramFlip, OrderSwap, False)
+        Dim OldImage As Drawing.Image = PIC_Diagram.Image
         PIC_Diagram.Image = GetArrangementDiagram(JctIndex, JctObj(JctIndex).JTeeWye.TYType)
+        If OldImage IsNot Nothing Then OldImage.Dispose()
     End Sub
 End Class
