@@ -139,7 +139,10 @@ Friend Class SourceList
     End Function
 
     Public Sub Clear() Implements IList.Clear
-        SourceInfoList.Clear()
+        For Each SourceNode As ModelDiagnostics_Form.MainSourceNodesEnum In SourceInfoList.Keys
+            SourceInfoList(SourceNode).Clear()
+            HighestImpactList(SourceNode) = ModelDiagnostics_Form.ImpactEnum.None
+        Next
     End Sub
 
     Public Function IndexOf(ByVal value As Object) As Integer Implements IList.IndexOf
