@@ -70,7 +70,7 @@ Imports StackFrame = System.Diagnostics.StackFrame
         SelectedNodes.Add(node)
         ExpandNodeParents(node)
         SelectedNodes.Add(parentnode)
-        ExpandNodeParents(node)
+        ExpandNodeParents(parentnode)
         For Each nd As DiagramTreeNode In DiagramTreeNodes
             If parentnode.TreeNodeType = nd.TreeNodeType And CompareNodeText(parentnode, nd) Then
                 ' Nodes whose Path starts with "Pipes" are left out of the matches.
@@ -674,8 +674,8 @@ Imports StackFrame = System.Diagnostics.StackFrame
                     nd4.NodesIn.Add(nd2)
                     nd2.NodesOut.Add(nd4)
                     sz = TextRenderer.MeasureText(nd4.Text, nd4.Label.Font)
-                    If sz.Width > MaxWidths(1) Then
-                        MaxWidths(1) = sz.Width
+                    If sz.Width > MaxWidths(2) Then
+                        MaxWidths(2) = sz.Width
                     End If
                     ListNodes.Add(nd4)
                     Me.MakeLink(nd2.RightPort, nd4.LeftPort)
