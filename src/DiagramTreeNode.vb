@@ -57,7 +57,7 @@ Friend Class DiagramTreeNode
 
         ' A width-0 pen draws a one-pixel line at any zoom. Selected nodes get a 2-pixel border in
         ' the view's primary selection color.
-        Dim p As Pen = New Pen(Color.Silver, 0)
+        Using p As Pen = New Pen(Color.Silver, 0)
         If view.Selection.Contains(Me) Then
             p.Color = view.PrimarySelectionColor
             p.Width = 2
@@ -66,6 +66,7 @@ Friend Class DiagramTreeNode
         ' node, including expanded details.
         g.DrawRectangle(p, Left, Top, Width, 22)
         g.DrawRectangle(p, Left, Top, Width, Height)
+        End Using
 
     End Sub
 
