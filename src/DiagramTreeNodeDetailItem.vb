@@ -991,6 +991,7 @@ NextF:
         Dim sfmt As New StringFormat
         sfmt.Trimming = StringTrimming.EllipsisCharacter
         g.DrawString(rightString, Font, Brushes.Blue, New RectangleF(Left + sLeftSize.Width, Me.Location.Y + 3, rightWidth, sRightSize.Height), sfmt)
+        sfmt.Dispose()
 
 
     End Sub
@@ -1028,6 +1029,8 @@ NextF:
                     Dim sfmt As New StringFormat
                     sfmt.Trimming = StringTrimming.EllipsisCharacter
                     g.DrawString(key, Font, Brushes.Black, New RectangleF(Left + 2, y, Width - 3, sKeySize.Height), sfmt)
+                    sfmt.Dispose()
+                    myfont.Dispose()
                     ' Row height comes from the key's measured height. The value pass uses the
                     ' same measure, so rows line up.
                     y += sKeySize.Height
@@ -1076,6 +1079,7 @@ NextF:
                     Else
                         g.DrawString(value, Font, Brushes.Black, New RectangleF(Left + 2 + hWidth, y, ValueWidth, sValueSize.Height), sfmt)
                     End If
+                    sfmt.Dispose()
 
                     y += sKeySize.Height
                     ' A light leader line runs from the end of the key to the value column, 3 px
