@@ -984,7 +984,7 @@ Skip_Workspace_Prefs:
         errmsg = "Reference Data"
 
         LoadReference(FileNum, ErrorFlag)
-        If ResultCode = -1 Then
+        If ErrorFlag = -1 Then
             GoTo HandleError1
         End If
 
@@ -1059,6 +1059,7 @@ Skip_Workspace_Prefs:
 
         FORMMDI.displayStatus("Setting Up Workspace Objects")
 
+        Dim OpenedPathName As String = ProjectPathName
         'Ask if want to rename to .ARO if necessary
         If ConvertFile Then
             Cursor.Current = Cursors.Default
@@ -1085,7 +1086,7 @@ Skip_Workspace_Prefs:
             ' Version 12 gives ".bak_A12" and version 9 gives ".bak_A9". The copy is made from the
             ' file on disk before any save.
             Dim br As String = ".bak_A" & OriginalFileVersion.ToString("##")
-            FileCopy(ProjectPathName, FileIO_Mod.ProjectPathNameNoExt & br)
+            FileCopy(OpenedPathName, FileIO_Mod.ProjectPathNameNoExt & br)
         End If
 
         ' This is the only place the autosave timers are restarted.
