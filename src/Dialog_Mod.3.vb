@@ -480,7 +480,7 @@ Partial Module Dialog_Mod
                                 ToSTR(MaxAllowedPipes) & ")."
                         ClearModelObjects()
                         RetValue = -1
-                        Exit Sub
+                        GoTo ErrTrap
                     End If
                 Next i
 
@@ -506,7 +506,7 @@ Partial Module Dialog_Mod
                 'reference data
                 S1 = "Reference Data"
                 LoadReference(FileNum, ErrorFlag)
-                If RetValue = -1 Then GoTo ErrTrap
+                If ErrorFlag = -1 Then GoTo ErrTrap
 
                 'Legacy files with no layer support
                 If OrigFileAppNum = appNumbers.appNumberFathom And
@@ -690,10 +690,27 @@ ErrTrap:
             ImageCopy = If(My.Computer.Clipboard.GetImage, My.Computer.Clipboard.GetData(GetType(Bitmap).FullName))
 
             'Save the graph image
-            ImageCopy.Save(FORMMDI.CMDialogSave.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            ImageCopy.Save(FORMMDI.CMDialogSave.FileName, GraphImageFormat(FORMMDI.CMDialogSave.FileName))
 
         End If
     End Sub
+    ''' <summary>
+    ''' Returns the image format matching the file extension, JPEG when it is not recognised.
+    ''' </summary>
+    Private Function GraphImageFormat(ByVal FileName As String) As System.Drawing.Imaging.ImageFormat
+        Select Case Path.GetExtension(FileName).ToLowerInvariant()
+            Case ".bmp"
+                Return System.Drawing.Imaging.ImageFormat.Bmp
+            Case ".png"
+                Return System.Drawing.Imaging.ImageFormat.Png
+            Case ".gif"
+                Return System.Drawing.Imaging.ImageFormat.Gif
+            Case ".wmf"
+                Return System.Drawing.Imaging.ImageFormat.Wmf
+            Case Else
+                Return System.Drawing.Imaging.ImageFormat.Jpeg
+        End Select
+    End Function
     ''' <summary>
     ''' Writes the Mass Data Graphs preferences, one "Name= value" line each.
     ''' </summary>
