@@ -29,8 +29,8 @@ Partial Module Dialog_Mod
                 MsgText = "Would you still like to save the model?"
                 Dim res As DialogResult = MessageBox.Show(FORMMDI, MsgText, "Save Model", MessageBoxButtons.YesNo)
                 If res = Windows.Forms.DialogResult.No Then
-                    ' Declining returns without touching Cancel_Op, so the caller sees whatever
-                    ' value it passed in.
+                    ' Declining sets Cancel_Op, so the caller stops as well.
+                    Cancel_Op = True
                     Return
                 End If
             End If
@@ -113,8 +113,10 @@ Partial Module Dialog_Mod
             Filename = FORMMDI.CMDialogSave.FileName
 
             OutFileNum = FreeFile()
+            FileOpen(OutFileNum, Filename, OpenMode.Output)
             ' The header line is written in upper case and ends with " SUPERFILE".
             PrintLine(OutFileNum, ToUpperAFT(GetAppVersionString(6)) & " SUPERFILE")
+            FileClose(OutFileNum)
 
         End If
     End Sub
