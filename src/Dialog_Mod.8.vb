@@ -56,7 +56,7 @@ Partial Module Dialog_Mod
 
 		' This reverses SaveProcessStart step by step, and the controls are re-enabled even when
 		' no form exists.
-		formCancel.Cursor = Cursors.Default
+		If formCancel IsNot Nothing Then formCancel.Cursor = Cursors.Default
 
 		''Enable any further functions
 		FORMMDIControls.Enabled = True
@@ -341,11 +341,14 @@ Partial Module Dialog_Mod
 					ComponentData.ScenarioMgr.Scenario(StartingScenarioIndex).ResetGroupManagerToScenario(ComponentData.WkspGroups, False)
 				End If
 
-				''Save all to file
-				ComponentData.WkspGroups.SaveAllGroups(TempFile)
-				''Return groups to updated form
-				''(Scenario mode may not have updated to current on workspace)
-				ComponentData.WkspGroups.CopyMeFrom(TempGroupMgr)
+				Try
+					''Save all to file
+					ComponentData.WkspGroups.SaveAllGroups(TempFile)
+				Finally
+					''Return groups to updated form
+					''(Scenario mode may not have updated to current on workspace)
+					ComponentData.WkspGroups.CopyMeFrom(TempGroupMgr)
+				End Try
 
 				''WrapperCod to Write the DesignAlerts (After Component Groups but before alerts)
 				If FileIO_Mod.SaveStatus >= 2 Then FileIO_Mod.SaveStatus = FileIO_Mod.SaveStateEnum.DesignAlertsAndEvents
