@@ -762,12 +762,12 @@ PROC_ERR:
                         freader.Close()
 
                         ' parse off the user name at end of lock
-                        Dim LockMsg As New General_RadioButtons_Form
+                        Using LockMsg As New General_RadioButtons_Form
 
                         ' The locking user's name is read from the end of the lock text, after the
                         ' last "User: " marker. Only the text after the last backslash is kept, so
                         ' a domain prefix is dropped.
-                        locking_user = lock.Substring(lock.LastIndexOf("User: ") + 7)
+                        locking_user = lock.Substring(lock.LastIndexOf("User: ") + 6)
                         If (locking_user.Contains("\")) Then
                             locking_user = locking_user.Substring(locking_user.LastIndexOf("\") + 1)
                         End If
@@ -894,6 +894,7 @@ PROC_ERR:
                             Exit Function
 
                         End If
+                        End Using
 
                     End If
                 End If
