@@ -7,7 +7,7 @@ Public Class DirectedDiagram
     Friend Visited As Boolean = False
 
     ''' <summary>
-    ''' Elevation arrives as an Integer, so the Single field only ever holds whole feet.
+    ''' Elevation arrives as an Integer; a fractional elevation is set on the Elevation field after construction.
     ''' </summary>
     Friend Sub New(ByVal NumberIn As Integer, ByVal ElevationIn As Integer)
       Number = NumberIn
@@ -73,9 +73,8 @@ Public Class DirectedDiagram
           ElevationFt = 0.0F
         End If
       End If
-      ' CInt rounds to the nearest whole foot, with halves going to even, so 12.6 ft is stored as
-      ' 13 and 12.5 ft as 12.
-      JunctionsIn.Add(New DiagramJunction(JctObj(JctIndex).Number, CInt(ElevationFt)))
+      ' The elevation is stored in feet as computed, without rounding.
+      JunctionsIn.Add(New DiagramJunction(JctObj(JctIndex).Number, 0) With {.Elevation = ElevationFt})
     Next
 
     For PipeIndex As Integer = 1 To MaxPipeIndex
@@ -112,7 +111,7 @@ Public Class DirectedDiagram
           ElevationFt = 0.0F
         End If
       End If
-      JunctionsIn.Add(New DiagramJunction(JctObj(JctIndex).Number, CInt(ElevationFt)))
+      JunctionsIn.Add(New DiagramJunction(JctObj(JctIndex).Number, 0) With {.Elevation = ElevationFt})
     Next
 
     ' The two cut points get junction numbers Integer.MinValue and Integer.MaxValue, which never
@@ -165,8 +164,7 @@ Public Class DirectedDiagram
 
     'Both diagrams should be in order by junction and pipe number, since GetCurrentConnections uses a FOR loop from 1 to MaxIndex.
     For I = 0 To Junctions.Count - 1
-      ' Elevations are whole feet after CInt, so CheckElevations ignores changes that round to the
-      ' same value. For example, 12.4 and 12.2 ft both give 12.
+      ' Elevations are compared exactly in feet when CheckElevations is set.
       If Junctions(I).Number <> JunctionsIn(I).Number Or
         (CheckElevations AndAlso Junctions(I).Elevation <> JunctionsIn(I).Elevation) Then Return True
     Next
