@@ -88,14 +88,14 @@ Friend Class DuctSize_Form
                 End With
 
                 'Check for zero increment
-            ElseIf (TXT_MaxWidth.Text <> TXT_MinWidth.Text) And TXT_IncrWidth.Text = "0" Then
+            ElseIf (TXT_MaxWidth.Text <> TXT_MinWidth.Text) And CommonNumbers.CSingle(TXT_IncrWidth.Text) = 0 Then
                 s.Append("Width increment must be greater than zero if maximum and minimum duct width are different.")
                 ErrorFlag = True
                 With TXT_IncrWidth
                     If .Visible And .Enabled Then .Focus()
                 End With
 
-            ElseIf (TXT_MaxHeight.Text <> TXT_MinHeight.Text) And TXT_IncrHeight.Text = "0" Then
+            ElseIf (TXT_MaxHeight.Text <> TXT_MinHeight.Text) And CommonNumbers.CSingle(TXT_IncrHeight.Text) = 0 Then
                 s.Append("Height increment must be greater than zero if maximum and minimum duct height are different.")
                 ErrorFlag = True
 
