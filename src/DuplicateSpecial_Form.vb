@@ -636,10 +636,11 @@ Friend Class DuplicateSpecial_Form
                     Result = ShowMessage(MSG, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     If Result = System.Windows.Forms.DialogResult.Yes Then
                         'use a valid increment base on the default incremental increase of a unit value
-                        Call WorkspaceDup(wrkspace, True, 0, GroupCreated, True)
+                        Call WorkspaceDup(wrkspace, True, 0, GroupCreated, CHK_CopyLayerSettings.Checked)
                     Else
                         'go back to the form
                         Call BTN_Cancel_Click(BTN_Cancel, New EventArgs())
+                        Exit Function
                     End If
 
                 ' Nothing is duplicated here. The suggested increment goes into the combo and the
