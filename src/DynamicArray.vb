@@ -61,6 +61,7 @@ Friend Class DynamicArray
 
       ' Insert values into array at Index position
       mvarElement(Index) = Value
+      mvarSecondElement(Index) = Nothing
 
     End If
 
@@ -74,6 +75,7 @@ Friend Class DynamicArray
 
     mvarNumElements = 0
     mvarElement = Nothing
+    mvarSecondElement = Nothing
 
 #End Region
   End Sub
