@@ -511,8 +511,8 @@ Friend Class EGISWrapper
 
         'Variables used to hold max x and y values in both negative and positive direction
         Dim MaxX As Double = Math.Abs(Me.BiggestX)
-        Dim MaxY As Double = Math.Abs(Me.SmallestX)
-        Dim MinX As Double = Math.Abs(Me.BiggestY)
+        Dim MaxY As Double = Math.Abs(Me.BiggestY)
+        Dim MinX As Double = Math.Abs(Me.SmallestX)
         Dim MinY As Double = Math.Abs(Me.SmallestY)
         Dim TotalX As Single = CSng(BiggestX - SmallestX)
         Dim TotalY As Single = CSng(Me.BiggestY - Me.SmallestY)
@@ -590,7 +590,7 @@ Friend Class EGISWrapper
                             Me.PrivWorkspaceScalingFactor = SmallestGridScaleFactor / SmallestDeltaX
                             NewScaleAchieved = True
 
-                        ElseIf SmallestDeltaY > SmallestDeltaX Then
+                        Else
                             Me.PrivWorkspaceScalingFactor = SmallestGridScaleFactor / SmallestDeltaY
                             NewScaleAchieved = True
 
@@ -618,13 +618,13 @@ Friend Class EGISWrapper
                             Case 8
                                 'Only option left is grid size is 2.5, check for negatives first
 
-                                If MaxX > MaxY And MaxX > MinX And MaxX > MinY Then
+                                If MaxX >= MaxY And MaxX >= MinX And MaxX >= MinY Then
                                     Me.PrivWorkspaceScalingFactor = 2.0e9 / MaxX
-                                ElseIf MinX > MaxX And MinX > MaxY And MinX > MinY Then
+                                ElseIf MinX >= MaxX And MinX >= MaxY And MinX >= MinY Then
                                     Me.PrivWorkspaceScalingFactor = 2.0e9 / MinX
-                                ElseIf MaxY > MaxX And MaxY > MinX And MaxY > MinY Then
+                                ElseIf MaxY >= MaxX And MaxY >= MinX And MaxY >= MinY Then
                                     Me.PrivWorkspaceScalingFactor = 2.0e9 / MaxY
-                                ElseIf MinY > MaxX And MinY > MaxY And MinY > MinX Then
+                                ElseIf MinY >= MaxX And MinY >= MaxY And MinY >= MinX Then
                                     Me.PrivWorkspaceScalingFactor = 2.0e9 / MinY
                                 End If
                                 ComponentData.WorkspacePref.SnapToGrid = 0
@@ -968,7 +968,9 @@ Friend Class EGISWrapper
     Private Sub SetSavedDataFlag()
         'Look for all values being unset for pipes and junctions
         If SelectedLabelIndexPipes = -1 And
-            FrictionArray(0) = -1 And FrictionArray(1) = -1 And FrictionArray(2) = "-1" And
+            (FrictionArray(0) Is Nothing OrElse FrictionArray(0) = -1) And
+            (FrictionArray(1) Is Nothing OrElse FrictionArray(1) = -1) And
+            (FrictionArray(2) Is Nothing OrElse FrictionArray(2) = "-1") And
             LengthDictionary Is Nothing And InnerDiameterDictionary Is Nothing And
             SelectedLabelIndexJunctions = -1 And ElevationDictionary Is Nothing And LiquidElevationDictionary Is Nothing Then
             SavedDataFlag = False
