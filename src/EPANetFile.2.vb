@@ -202,9 +202,9 @@ Partial Class EPANetFile
                                 'tests for an alpha character in the initial character
                                 If HasAlphaCharacters(lineItems(0)) Then
                                     'unqiue jct name
-                                    If lineItems(lineItems.Length - 1).Length > 2 Then
-                                        ' If the last field is longer than two characters, it
-                                        ' becomes the name with its first character dropped.
+                                    If lineItems(lineItems.Length - 1).Length > 2 AndAlso lineItems(lineItems.Length - 1).StartsWith(";") Then
+                                        ' If the last field starts with ";" and is longer than two
+                                        ' characters, it becomes the name with its first character dropped.
                                         ' Example: ";Hydrant" gives "Hydrant". A field of one or
                                         ' two characters falls back to "Junction " plus the ID.
                                         jctname = lineItems(lineItems.Length - 1).Substring(1, lineItems(lineItems.Length - 1).Length - 1)
@@ -222,7 +222,7 @@ Partial Class EPANetFile
                                 Else
                                     If CDouble(lineItems(0)) >= 100000 Then
                                         'unqiue jct name
-                                        If lineItems(lineItems.Length - 1).Length > 2 Then
+                                        If lineItems(lineItems.Length - 1).Length > 2 AndAlso lineItems(lineItems.Length - 1).StartsWith(";") Then
                                             jctname = lineItems(lineItems.Length - 1).Substring(1, lineItems(lineItems.Length - 1).Length - 1)
                                         Else
                                             jctname = "Junction " & lineItems(0)
@@ -233,7 +233,7 @@ Partial Class EPANetFile
                                         EPAInfo.AddJct(jctname, m, CDbl(lineItems(1)), CDbl(If(lineItems(2).StartsWith(";"), 0.0, lineItems(2))), 0,
                                                        lineItems(0))
                                     Else
-                                        If lineItems(lineItems.Length - 1).Length > 2 Then
+                                        If lineItems(lineItems.Length - 1).Length > 2 AndAlso lineItems(lineItems.Length - 1).StartsWith(";") Then
                                             jctname = lineItems(lineItems.Length - 1).Substring(1, lineItems(lineItems.Length - 1).Length - 1)
                                         Else
                                             jctname = "Junction " & lineItems(0)
@@ -651,6 +651,8 @@ Partial Class EPANetFile
                                     If CDouble(lineItems(0)) >= 100000 Then
                                         'this valve needs to be converted to numeric format
 
+                                        EPAInfo.AddValve(n, CInt(Val(pipeNode1)), CInt(Val(pipeNode2)), Val(lineItems(3)), Val(lineItems(5)), valveType, lineItems(0),
+                                                    lineItems(1), lineItems(2))
                                         If Not jctList.ContainsKey(lineItems(0)) Then
                                             jctList.Add(lineItems(0), n)
                                         End If
@@ -727,7 +729,7 @@ Partial Class EPANetFile
                                     If lineItems(0).ToUpper = "ID" Then
                                         If lineItems.Length > 1 Then
                                             _id = lineItems(1)
-                                            _time = lineItems(2)
+                                            _time = If(lineItems.Length > 2, lineItems(2), "")
                                         Else
                                             _id = ""
                                             _time = ""
@@ -1009,6 +1011,7 @@ Partial Class EPANetFile
         Catch ex As Exception
             ' Any exception not caught earlier, such as a failed lookup or conversion, ends the
             ' import here with one message for the whole file.
+            FileClose(file)
             ShowMessage(ex, Nothing, "Error occurred while reading .inp file.")
         End Try
     End Sub
