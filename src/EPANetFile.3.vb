@@ -48,6 +48,7 @@ Partial Class EPANetFile
               {frictionModels.frictionHW, 0}  'HW roughness found
             }
             For i = 1 To PipeObj.Length - 1
+                If PipeObj(i) Is Nothing Then Continue For
                 Select Case PipeObj(i).RoughnessType
                     Case pipeFrictionType.AbsoluteSetting : dict(frictionModels.frictionAbsolute) += 1 'Darcy-Wiesbach
                     Case pipeFrictionType.HazenSetting : dict(frictionModels.frictionHW) += 1 'Hazen-williams
@@ -130,6 +131,7 @@ Partial Class EPANetFile
 
             For i = 1 To JctObj.Length - 1
                 junc = JctObj(i)
+                If junc Is Nothing Then Continue For
 
                 ' Only types in these ranges reach the pump, valve and unsupported-type
                 ' handling below. Types outside them, including 16, are written as plain
@@ -163,7 +165,7 @@ Partial Class EPANetFile
                     End If
 
                     'Begin to write the text to the EPANet file
-                    If junc.JctType = 3 Then export.AddReservoir(junc.Number, junc.JFlowKnown.Flow, 0, "")
+                    If junc.JctType = 3 Then export.AddJct(junc.Name, junc.Number, Round(junc.Elevation * Convert_To_Feet(junc.ElevationUnits), 2), junc.JFlowKnown.Flow, 0, "")
                     If junc.JctType = 4 Then export.AddReservoir(junc.Number, junc.JPresKnown.Pressure, 0, "")
                     If junc.JctType = 17 Then
                         ' The upstream bookend must be added before the link because it
@@ -241,6 +243,7 @@ Partial Class EPANetFile
                             Case ValveTypeSetting.Cpdv
                                 ShowMsg("Export Error  - Constant Pressure Drop Valve is not supported by EPANET")
                                 export.AddJct(junc.Name, junc.Number, 0, 0, 0, "")
+                                Continue For
                         End Select
                         AddUpstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
                         Pipe_Dia_in = Round(PipeObj(junc.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(junc.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
@@ -259,12 +262,13 @@ Partial Class EPANetFile
                     ElseIf junc.JctType = 10 Then
                         AddUpstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
                         Pipe_Dia_in = Round(PipeObj(junc.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(junc.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
-                        Pipe_Rough = PipeObj(junc.GetUpstreamPipeIndex(False)).Roughness
+                        If PipeObj(junc.GetUpstreamPipeIndex(False)).RoughnessType = pipeFrictionType.AbsoluteSetting Then Pipe_Rough = Round(PipeObj(junc.GetUpstreamPipeIndex(False)).Roughness * Convert_To_Feet(PipeObj(junc.GetUpstreamPipeIndex(False)).RoughnessUnits), 4) Else Pipe_Rough = PipeObj(junc.GetUpstreamPipeIndex(False)).Roughness
                         Pipe_Loss = PipeObj(junc.GetUpstreamPipeIndex(False)).Losses 'Localized losses
                         If JctObj(PipeObj(junc.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then ' If there is a downstream bookend
                             ' A check valve becomes a 1 ft pipe with status CV, using the
                             ' upstream pipe's diameter, roughness and losses.
                             export.AddPipe(EPAPipeNumber, JctObj(PipeObj(junc.GetUpstreamPipeIndex(False)).UpstreamJctIndex).Number, JctObj(PipeObj(junc.GetDownstreamPipeIndex).DownstreamJctIndex).Number, 1, Pipe_Dia_in, Pipe_Rough, Pipe_Loss, EPA_PipeStatus.CV, False, False, "", "", "", "")
+                            EPAPipeNumber += 1
                         Else
                             export.AddPipe(EPAPipeNumber, nxtAvailPipeNumber - 1, nxtAvailPipeNumber, 1, Pipe_Dia_in, Pipe_Rough, Pipe_Loss, EPA_PipeStatus.CV, False, False, "", "", "", "")
                             EPAPipeNumber += 1
@@ -309,7 +313,7 @@ Partial Class EPANetFile
             '1        250    PAT_24     ;Reservoir 1 head 0r head variation
             For i = 1 To JctObj.Length - 1
                 junc = JctObj(i)
-                If junc.JTank IsNot Nothing Then ' THIS IS A TANK
+                If junc IsNot Nothing AndAlso junc.JTank IsNot Nothing Then ' THIS IS A TANK
                     ' TankType 0 becomes a reservoir whose head is the surface pressure
                     ' converted to feet of water.
                     If junc.JTank.TankType = 0 Then ' IS A NON ELEVATED TANK THEREFORE RESERVOIR WITH A HEAD
@@ -324,7 +328,7 @@ Partial Class EPANetFile
             ' ID Elev  InitLevel      MinLevel    MaxLevel    Diameter    MinVol  (VolCurve)
             For i = 1 To JctObj.Length - 1
                 junc = JctObj(i)
-                If junc.JTank IsNot Nothing Then 'THIS IS A TANK
+                If junc IsNot Nothing AndAlso junc.JTank IsNot Nothing Then 'THIS IS A TANK
                     ' Any nonzero TankType counts as elevated here.
                     If junc.JTank.TankType Then 'IS AN ELEVATED TANK
                         If junc.JTank.UseTankVolumeData = 1 Then 'Use volume tables, so treat like a variable area tank
@@ -384,7 +388,7 @@ Partial Class EPANetFile
             ' EMITTERS
             For i = 1 To JctObj.Length - 1
                 junc = JctObj(i)
-                If junc.JctType = 12 Then Continue For
+                If junc Is Nothing OrElse junc.JctType = 12 Then Continue For
                 If junc.JctType = 16 Then
                     ' Only type 16 junctions get emitters, and other spray loss types are
                     ' written as a placeholder junction.
