@@ -31,6 +31,7 @@ Partial Friend Class EPANetFile
         Dim charRoughness As Double
         Dim charLoss As Double
         Dim CoordExists As Boolean = False
+        Dim VertID As Integer
 
         'First add all junctions
         NextIndex = import.EPA_GetAvailablePipeNum
@@ -123,18 +124,22 @@ Partial Friend Class EPANetFile
                     ' A renumbered pump's vertices still carry its old id, so the vertex is
                     ' searched under the key that jctcorrections maps to the new number.
                     If HasAlphaCharacters(GetKeyFromValue(jctcorrections, pumps(i).Number)) Then
-                        counter = GetLastVertexForPump_or_ValveFromID(import, jctcorrections(pumps(i).Name))
+                        VertID = jctcorrections(pumps(i).Name)
                     Else
-                        counter = GetLastVertexForPump_or_ValveFromID(import, CInt(GetKeyFromValue(jctcorrections, pumps(i).Number)))
+                        VertID = CInt(GetKeyFromValue(jctcorrections, pumps(i).Number))
                     End If
                 Else
-                    counter = GetLastVertexForPump_or_ValveFromID(import, pumps(i).Number)
+                    VertID = pumps(i).Number
                 End If
+                counter = GetLastVertexForPump_or_ValveFromID(import, VertID)
 
                 ' With no vertex, the pump goes at the midpoint of its end nodes: up (0,0) and
                 ' down (100,40) give (50,20). Otherwise it goes midway between the last vertex
                 ' carrying its id and the downstream node: vertex (80,40) and down (100,40) give
                 ' (90,40).
+                If DownCoord Is Nothing OrElse (counter = -1 AndAlso UpCoord Is Nothing) Then
+                    Continue For
+                End If
                 If counter = -1 Then
                     TmpVert = New System.Drawing.PointF((DownCoord.X + UpCoord.X) / 2.0, (DownCoord.Y + UpCoord.Y) / 2.0)
                 Else
@@ -180,18 +185,18 @@ Partial Friend Class EPANetFile
                             import.AddPipe(NextIndex, jcts(UpIndex).Number, pumps(i).Number, 1, charDia, charRoughness, charLoss, EPA_PipeStatus.OPEN, False, True, "", "", "", "")
                             ' This must run before NextIndex is incremented so the vertices are
                             ' moved onto the pipe just added.
-                            import.UpdateVertices(pumps(i).Number, NextIndex)
+                            import.UpdateVertices(VertID, NextIndex)
                             NextIndex += 1
                         End If
 
                     Case EPA_JunctionTypes.Reservoir
                         import.AddPipe(NextIndex, resvrs(UpIndex).Number, pumps(i).Number, 1, charDia, charRoughness, charLoss, EPA_PipeStatus.OPEN, False, True, "", "", "", "")
-                        import.UpdateVertices(pumps(i).Number, NextIndex)
+                        import.UpdateVertices(VertID, NextIndex)
                         NextIndex += 1
 
                     Case EPA_JunctionTypes.Tank
                         import.AddPipe(NextIndex, tanks(UpIndex).Number, pumps(i).Number, 1, charDia, charRoughness, charLoss, EPA_PipeStatus.OPEN, False, True, "", "", "", "")
-                        import.UpdateVertices(pumps(i).Number, NextIndex)
+                        import.UpdateVertices(VertID, NextIndex)
                         NextIndex += 1
 
                 End Select
@@ -203,18 +208,18 @@ Partial Friend Class EPANetFile
                             DownPipe.isUpstreamFormerLink = True
                         Else
                             import.AddPipe(NextIndex, pumps(i).Number, jcts(DownIndex).Number, 1, charDia, charRoughness, charLoss, EPA_PipeStatus.OPEN, True, False, "", "", "", "")
-                            import.UpdateVertices(pumps(i).Number, NextIndex)
+                            import.UpdateVertices(VertID, NextIndex)
                             NextIndex += 1
                         End If
 
                     Case EPA_JunctionTypes.Reservoir
                         import.AddPipe(NextIndex, pumps(i).Number, resvrs(DownIndex).Number, 1, charDia, charRoughness, charLoss, EPA_PipeStatus.OPEN, True, False, "", "", "", "")
-                        import.UpdateVertices(pumps(i).Number, NextIndex)
+                        import.UpdateVertices(VertID, NextIndex)
                         NextIndex += 1
 
                     Case EPA_JunctionTypes.Tank
                         import.AddPipe(NextIndex, pumps(i).Number, tanks(DownIndex).Number, 1, charDia, charRoughness, charLoss, EPA_PipeStatus.OPEN, True, False, "", "", "", "")
-                        import.UpdateVertices(pumps(i).Number, NextIndex)
+                        import.UpdateVertices(VertID, NextIndex)
                         NextIndex += 1
 
                 End Select
@@ -424,7 +429,7 @@ Partial Friend Class EPANetFile
                     Select Case UpType
                         Case EPA_JunctionTypes.Jct
                             If jcts(UpIndex).Name = "Valve Bookend (upstream)" Then
-                                UpPipe.DownstreamNumber = pipes(i).Number
+                                UpPipe.DownstreamNumber = NewCVEPANumber
                                 UpPipe.isDownstreamFormerLink = True
                             Else
                                 ' Unlike pumps and valves, no vertices are moved onto the pipes
@@ -446,7 +451,7 @@ Partial Friend Class EPANetFile
                     Select Case DownType
                         Case EPA_JunctionTypes.Jct
                             If jcts(DownIndex).Name = "Valve Bookend (downstream)" Then
-                                DownPipe.UpstreamNumber = pipes(i).Number
+                                DownPipe.UpstreamNumber = NewCVEPANumber
                                 DownPipe.isUpstreamFormerLink = True
                             Else
                                 import.AddPipe(NextIndex, NewCVEPANumber, jcts(DownIndex).Number, 1, charDia, charRoughness, charLoss, EPA_PipeStatus.OPEN, True, False, "", "", "", "")
@@ -583,6 +588,9 @@ Again:
             If valves(i).Number < CurrentNum Then
                 'The valve number is less than the highest number of a real junction, tank or reservoir.
                 'Change the valve number to the next available number
+                Do While IsSpecialNumberTaken(CurrentNum, valves, pumps)
+                    CurrentNum += 1
+                Loop
                 corrections.Add(CStr(valves(i).Number), CurrentNum)
                 OldNumber = valves(i).Number
                 valves(i).Number = CurrentNum
@@ -595,6 +603,9 @@ Again:
             If pumps(i).Number < CurrentNum Then
                 'The pump number is less than the highest number of a real junction, tank or reservoir.
                 'Change the pump number to the next available number
+                Do While IsSpecialNumberTaken(CurrentNum, valves, pumps)
+                    CurrentNum += 1
+                Loop
                 corrections.Add(CStr(pumps(i).Number), CurrentNum)
                 OldNumber = pumps(i).Number
                 pumps(i).Number = CurrentNum
@@ -603,6 +614,17 @@ Again:
         Next
 
     End Sub
+
+    Private Function IsSpecialNumberTaken(ByVal number As Integer, ByVal valves() As EPA_Valve, ByVal pumps() As EPA_Pump) As Boolean
+        Dim i As Integer
+        For i = 1 To valves.Length - 1
+            If valves(i).Number = number Then Return True
+        Next
+        For i = 1 To pumps.Length - 1
+            If pumps(i).Number = number Then Return True
+        Next
+        Return False
+    End Function
 
     ''' <summary>
     ''' Messages accumulate in Errortext, one per line.
