@@ -334,7 +334,7 @@ Partial Friend Class EPANetFile
                 Next j
             Next i
 
-            ' Each pass dequeues removePipeValues exactly once, in either branch. This keeps each
+            ' Each pass dequeues removePipeValues exactly once, in every branch. This keeps each
             ' kept name paired with its removed coordinate.
             For Each c As EPA_Coordinate In removeJcts
                 Dim removePipeNum As Integer = -1 'this is the index of the pipe whose up/down stream values need to be set with removal of junction
@@ -349,7 +349,9 @@ Partial Friend Class EPANetFile
                     removePipeNum = FindPipeFromDownstreamName(c.Name) 'Find in terms of upstream and downstream nodes, which pipe index points to the junction to be removed
                     pipeDir = "down"
                 End If
-                If pipeDir = "up" Then ' set the correct pipe properties
+                If removePipeNum = 0 Then 'no pipe names this junction, so no pipe is repointed
+                    removePipeValues.Dequeue()
+                ElseIf pipeDir = "up" Then ' set the correct pipe properties
                     ' The kept coordinate's Name is looked up as a junction NameInFile, so the two
                     ' names must agree. If they do not, FindJctFromNameInFile returns Nothing and
                     ' reading .Number throws.
@@ -413,9 +415,10 @@ Partial Friend Class EPANetFile
                     coord(i - 1) = coord(i)
                 End If
             Next i
-            ' The array shrinks whether or not a name matched, so the name passed in must be
-            ' present. Otherwise the last coordinate is dropped.
-            ReDim Preserve coord(0 To coord.Length - 2) 'resize
+            ' The array shrinks only when a name matched, so an unknown name leaves it as it was.
+            If Not removeNum < 0 Then
+                ReDim Preserve coord(0 To coord.Length - 2) 'resize
+            End If
         End Sub
 
         Public Sub AddPipe(ByVal NumberIn As Integer, ByVal upIn As Integer, ByVal downIn As Integer, ByVal LengthIn As Double, ByVal DiamIn As Double, ByVal RoughnessIn As Double, ByVal LossIn As Double, Optional ByVal StatusIn As EPA_PipeStatus = EPA_PipeStatus.OPEN, Optional ByVal isUpFormerLink As Boolean = False, Optional ByVal isDownFormerLink As Boolean = False, Optional ByVal NameIn As String = "", Optional ByVal NameInFileIn As String = "", Optional ByVal upJctNameIn As String = "", Optional ByVal downJctNameIn As String = "")
