@@ -57,7 +57,7 @@ Partial Class EPANetFile
             Dim i As Integer
             ReDim Preserve coord(coord.Length)
             coord(coord.Length - 1) = New EPA_Coordinate
-            For i = 1 To coord.Length - 1
+            For i = 1 To coord.Length - 2
                 If xIn = coord(i).X And yIn = coord(i).Y Then
                     xIn = xIn + 4
                 End If
@@ -179,6 +179,7 @@ Partial Class EPANetFile
         Friend Sub AddVolCurveExport(ByVal volumeCurve As RawDataSet, ByVal curveID As String)
             'Add volume curve to EPA list of curves
             Dim i As Integer
+            Dim k = 1
             Dim x As Double
             Dim xSpecial As Boolean
             Dim xU As String
@@ -203,12 +204,13 @@ Partial Class EPANetFile
                 xSpecial = (x > Common_Mod.GetSpecialOutputFlags(0, True))
                 ySpecial = (ySet > Common_Mod.GetSpecialOutputFlags(0, True))
                 If (xSpecial And ySpecial) Then
-                    ' The pair index is taken from the source point position i, not from a count
-                    ' of kept points.
-                    If (i - 1) <> 0 Then curves(curves.Length - 1).addPair()
+                    ' The pair index is taken from a count k of kept points, not from the source
+                    ' point position i.
+                    If (k - 1) <> 0 Then curves(curves.Length - 1).addPair()
                     x *= Units_Mod.Convert_To_Feet(xU)
                     ySet *= Units_Mod.Convert_To_Feet_Cubed(u)
-                    curves(curves.Length - 1).setPair((i - 1), x, ySet)
+                    curves(curves.Length - 1).setPair((k - 1), x, ySet)
+                    k = k + 1
                 End If
             Next
         End Sub
@@ -506,8 +508,8 @@ Partial Class EPANetFile
         End Property
         Friend ReadOnly Property GetMaxY As Double
             Get
-                ' The running maximum starts at 0 rather than at the first coordinate.
-                Dim maxY As Double = 0
+                ' The running maximum starts at the first coordinate, or at 0 when there is none.
+                Dim maxY As Double = If(coord.Length > 1, coord(1).Y, 0)
                 For Each c In coord
                     If (Not c Is Nothing) Then
                         If c.Y > maxY Then maxY = c.Y
