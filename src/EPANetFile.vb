@@ -14,9 +14,10 @@ Partial Friend Class EPANetFile
         Me.Errortext = ""
 
         'Open the file to be imported
-        Dim lines As Integer = System.IO.File.ReadAllLines(path).Length.ToString
+        Dim lines As Integer
         Dim fid As Integer = FreeFile()
         Try
+            lines = System.IO.File.ReadAllLines(path).Length.ToString
             FileOpen(fid, path, OpenMode.Input)
         Catch ex As Exception
             ShowMessage("Import Error: the chosen file does not exist.", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
