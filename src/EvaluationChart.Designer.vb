@@ -26,11 +26,15 @@ Partial Module CommonRootFinders
             ChartArea1.Name = "ChartArea1"
             Dim NoOfIntervals As Integer = 10
 
-            ChartArea1.AxisX.Interval = (Math.Floor(MaxVarEval) - Math.Ceiling(MinVarEval)) / NoOfIntervals
+            Dim XSpan As Double = Math.Floor(MaxVarEval) - Math.Ceiling(MinVarEval)
+            If XSpan <= 0 Then XSpan = Math.Max(Math.Ceiling(MaxVarEval) - Math.Floor(MinVarEval), 1)
+            ChartArea1.AxisX.Interval = XSpan / NoOfIntervals
             ChartArea1.AxisX.Maximum = Math.Ceiling(MaxVarEval) - Math.Ceiling(MaxVarEval) Mod ChartArea1.AxisX.Interval + ChartArea1.AxisX.Interval
             ChartArea1.AxisX.Minimum = Math.Floor(MinVarEval) - Math.Floor(MinVarEval) Mod ChartArea1.AxisX.Interval - ChartArea1.AxisX.Interval
 
-            ChartArea1.AxisY.Interval = (Math.Floor(MaxObjEval) - Math.Ceiling(MinObjEval)) / NoOfIntervals
+            Dim YSpan As Double = Math.Floor(MaxObjEval) - Math.Ceiling(MinObjEval)
+            If YSpan <= 0 Then YSpan = Math.Max(Math.Ceiling(MaxObjEval) - Math.Floor(MinObjEval), 1)
+            ChartArea1.AxisY.Interval = YSpan / NoOfIntervals
             ChartArea1.AxisY.Minimum = Math.Floor(MinObjEval) - Math.Floor(MinObjEval) Mod ChartArea1.AxisY.Interval - ChartArea1.AxisY.Interval
             ChartArea1.AxisY.Maximum = Math.Ceiling(MaxObjEval) - Math.Ceiling(MaxObjEval) Mod ChartArea1.AxisY.Interval + ChartArea1.AxisY.Interval
 
@@ -51,6 +55,7 @@ Partial Module CommonRootFinders
             Me.Name = "Form1"
             Me.Text = "Evaluations"
             AddHandler Me.Load, AddressOf Form1_Load
+            Me.chart1.EndInit()
             Me.ResumeLayout(False)
 
         End Sub
