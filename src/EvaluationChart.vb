@@ -93,11 +93,11 @@ Partial Module CommonRootFinders
 
         ''' <summary>
         ''' The result is clamped to include zero, so the red failure points at y=0 always fall
-        ''' inside the axis. A NaN objective after the first record never wins a comparison.
+        ''' inside the axis. A NaN objective never wins a comparison.
         ''' </summary>
         Private ReadOnly Property MaxObjEval() As Double
             Get
-                Dim MaxObj As Double = evals(0)(1)
+                Dim MaxObj As Double = 0
 
                 For Each Rec As Double() In evals
                     If Rec(1) > MaxObj Then MaxObj = Rec(1)
@@ -110,7 +110,7 @@ Partial Module CommonRootFinders
 
         Private ReadOnly Property MinObjEval() As Double
             Get
-                Dim MinObj As Double = evals(0)(1)
+                Dim MinObj As Double = 0
 
                 For Each Rec As Double() In evals
                     If Rec(1) < MinObj Then MinObj = Rec(1)
