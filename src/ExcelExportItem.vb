@@ -99,8 +99,8 @@ Friend Class ExcelExportItem
         S = S & "," & CommonNumbers.CBooleanWrite(Me.ExcelHeader)
         S = S & "," & CommonNumbers.CBooleanWrite(Me.ExcelUnits)
         S = S & "," & CommonNumbers.CBooleanWrite(Me.ExcelComments)
-        S = S & "," & Me.StartTime.ToString
-        S = S & "," & Me.EndTime.ToString
+        S = S & "," & CommonNumbers.CDecimalWrite(Me.StartTime.ToString)
+        S = S & "," & CommonNumbers.CDecimalWrite(Me.EndTime.ToString)
         Return S
 
     End Function
