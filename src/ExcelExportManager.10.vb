@@ -487,7 +487,7 @@ Partial Friend Class ExcelExportManager
                   If ComponentData.OutputData.UnitStyle Then
                      BaseUnitString = BaseUnitString & " (" & Units_Mod.GetUnitStyleText(ComponentData.OutputData.UnitStyle) & ")"
                   End If
-                  CheckForCellData(ExcelWorkbook.Name, ExcelWorksheet, WhatDataIsOverwritten.Units, ExportItemRow, MinStartingRow + ExcelHeadDiff + 1, FirstColumnNum + ExcelHeadOffset + ParamIDList.Count)
+                  CheckForCellData(ExcelWorkbook.Name, ExcelWorksheet, WhatDataIsOverwritten.Units, ExportItemRow, MinStartingRow + ExcelHeadDiff, FirstColumnNum + ExcelHeadOffset + ParamIDList.Count)
                   ExcelWorksheet.Cells(MinStartingRow + ExcelHeadDiff, FirstColumnNum + ExcelHeadOffset + ParamIDList.Count).Value2 = BaseUnitString
                End If
             End If
@@ -728,11 +728,12 @@ Partial Friend Class ExcelExportManager
                      If CheckParameter = True Then
                         ' The label is written once per block, on the first term, and takes a
                         ' row of its own.
+                        If ExportItem.ExcelHeader = False And CostTermsListIndex = 0 And Not ComponentData.OutputData.ShowSubTotalsOnly Then RowCount += 1
                         If ExportItem.ExcelHeader And CostTermsListIndex = 0 And Not ComponentData.OutputData.ShowSubTotalsOnly Then
                            RowCount += 1
                            'add total label above TOTAL column
                            ItemString = UnshownString
-                           Dim UnshownLabelRow As Integer = ExcelHeadDiff + HeadDiff + RowCount
+                           Dim UnshownLabelRow As Integer = MinStartingRow - 1 + ExcelHeadDiff + HeadDiff + RowCount
                            If ComponentData.OutputData.GroupPipeCosts And (ObjectType <> objtypesEnum.objtypeCostReportPipes) Then
                               UnshownLabelRow += HeadOffset
                            ElseIf ComponentData.OutputData.GroupPipeCosts And (ObjectType = objtypesEnum.objtypeCostReportPipes) Then
@@ -789,7 +790,7 @@ Partial Friend Class ExcelExportManager
 
                         Next 'next Item
                         If (Not ComponentData.OutputData.ShowSubTotalsOnly) Then
-                           UnshownRowCount = ExcelHeadDiff + HeadDiff + RowCount
+                           UnshownRowCount = MinStartingRow - 1 + ExcelHeadDiff + HeadDiff + RowCount
                            UnshownColumnCount = FirstColumnNum + ExcelHeadOffset + ExcelUnitsOffset
                            If ComponentData.OutputData.GroupPipeCosts And (ObjectType <> objtypesEnum.objtypeCostReportPipes) Then
                               UnshownRowCount += HeadOffset
@@ -881,7 +882,7 @@ Partial Friend Class ExcelExportManager
          Else
             CostNotOptimized = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Unshown", "", "", "", "", "", "") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Items", "", "", "", "", "", "")
          End If
-         ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).Value2 = CostNotOptimized
+         ExcelWorksheet.Cells(CostTotalRowCount, 1).Value2 = CostNotOptimized
 
          ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).Value2 = RunningUnshownNotOptCostTotal
          ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).NumberFormat = SubTotalNumDecimal
@@ -890,13 +891,14 @@ Partial Friend Class ExcelExportManager
       ' Items at optimization level 3 or above feed this row.
       If RunningUnshownOptCostTotal > 0.0 Then
          CostTotalRowCount += 1
+         Dim TotalValueColumn As Integer = CostTotalColumnCount
          CostTotalColumnCount = 1
 
          ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).Value2 = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Unshown", "", "", "", "", "", "") & " " &
          LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Items In Sizing", "", "", "", "", "", "")
 
-         ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).Value2 = RunningUnshownOptCostTotal
-         ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).NumberFormat = SubTotalNumDecimal
+         ExcelWorksheet.Cells(CostTotalRowCount, TotalValueColumn).Value2 = RunningUnshownOptCostTotal
+         ExcelWorksheet.Cells(CostTotalRowCount, TotalValueColumn).NumberFormat = SubTotalNumDecimal
       End If
 
       'Adds Text on the next line
