@@ -232,7 +232,7 @@ Partial Friend Class ExcelExportManager
             Case ComponentData.objtypesEnum.objtypeTankSummary
                 Return ComponentData.TankSumOutputParams(ParameterIDToGet).TextOnlyOutput
 
-            Case ComponentData.objtypesEnum.objtypePipeTransient
+            Case ComponentData.objtypesEnum.objtypePipeTransient, ComponentData.objtypesEnum.objtypePipeTransientMaxMin
                 Return ComponentData.PipeTransOutputParams(ParameterIDToGet).TextOnlyOutput
 
             Case ComponentData.objtypesEnum.objtypeSlurryTransient
