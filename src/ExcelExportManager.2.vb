@@ -254,6 +254,7 @@ Partial Friend Class ExcelExportManager
                 ' objects. ExcelApp itself stays open across batch scenarios.
                 ReleaseObject(ExcelWorksheet)
                 ExcelWorksheet = Nothing
+                ReleaseObject(ExcelWorkbook)
                 ExcelWorkbook = Nothing
             End If
             ' Only outside batch mode is Excel handed back to the user and all Excel objects
