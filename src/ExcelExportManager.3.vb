@@ -661,6 +661,7 @@ Partial Friend Class ExcelExportManager
                                     ' Setting Name throws for a duplicate or invalid name. The
                                     ' unnamed sheet is deleted so no stray sheet is left behind.
                                     ExcelWorksheet.Name = myListItem.SheetName
+                                    Workbook_Sheets.Add(ExcelWorksheet.Name)
                                 Catch ex As Exception
                                     'the worksheet name probably exists
                                     ExcelWorksheet.Delete()
@@ -885,7 +886,7 @@ Partial Friend Class ExcelExportManager
                     If ExcelWorksheet Is Nothing Then
                         AddError("The Worksheet """ & ExcelExportItemList(myXLGraphRow).SheetName & """ could not be found for exporting """ & ExcelExportItemList(myXLGraphRow).GraphListName & """. Please check previous error messages to see if the Workbook """ & ExcelWorkbook.Name & """ has too many Worksheets.  Could not export row " & CStr((myXLGraphRow + 1)) & ".")
                     Else
-                        ProcessExcelExportItemGraph(ExcelWorksheet, ExcelExportItemList(myXLGraphRow), myRow + 1)
+                        ProcessExcelExportItemGraph(ExcelWorksheet, ExcelExportItemList(myXLGraphRow), myXLGraphRow + 1)
                         AddCompletedTask("Exported row " & CStr(myXLGraphRow + 1) & ", """ & ExcelExportItemList.Item(myXLGraphRow).GraphListName & """ to Workbook """ & ExcelWorkbook.Name & """, Worksheet """ & ExcelWorksheet.Name & """, cells """ & ExcelExportItemList.Item(myXLGraphRow).StartCell & """ to """ & ExcelExportItemList.Item(myXLGraphRow).EndCell & """.")
                         w.UpdateProgressBar(myCurrentNonGraphExportItem)
                     End If
