@@ -24,7 +24,9 @@ Partial Friend Class ExcelExportManager
 		' so a copy the user already had open stays running.
 		If (IsNewInstanceOfExcel And (ExcelApp IsNot Nothing)) Then
 			' Got a new instance of Excel, close it to free memory
-			ExcelWorkbook.Close(False, Missing.Value, Missing.Value)
+			If (ExcelWorkbook IsNot Nothing) Then
+				ExcelWorkbook.Close(False, Missing.Value, Missing.Value)
+			End If
 			ExcelApp.Quit()
 		Else
 			' With an existing Excel instance, only a workbook this class created is closed.
@@ -187,12 +189,12 @@ Partial Friend Class ExcelExportManager
 				ColJ = 0
 
 				' How many levels is this message?
-				If (MessageStr.Contains("        ")) Then
+				If (MessageStr.StartsWith("        ")) Then
 					ColJ = 2
-					MessageStr = MessageStr.Substring(4)
-				ElseIf (MessageStr.Contains("    ")) Then
+					MessageStr = MessageStr.Substring(8)
+				ElseIf (MessageStr.StartsWith("    ")) Then
 					ColJ = 1
-					MessageStr = MessageStr.Substring(2)
+					MessageStr = MessageStr.Substring(4)
 				End If
 
 				If MessageStr <> "" Then
