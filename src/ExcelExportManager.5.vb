@@ -546,12 +546,16 @@ Partial Friend Class ExcelExportManager
                                 Case Is = "Operation Costs"
                                     eCostParam = optobjCostTypeEnum.optobjCostTypeOperation
                                 Case Is = "Subtotal of Recurring Costs"
-                                    eCostParam = optobjCostTypeEnum.optobjCostTypeMaintenance
+                                    Dvalue = GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeMaintenance, StartWithTagOrIndex) _
+                                            + GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeDowntime, StartWithTagOrIndex) _
+                                            + GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeOperation, StartWithTagOrIndex)
                                 Case Is = "Total Cost for Object"
-                                    ' Total = material + installation + maintenance.
+                                    ' Total = material + installation + maintenance + downtime + operation.
                                     Dvalue = GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeMaterial, StartWithTagOrIndex) _
                                             + GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeInstallation, StartWithTagOrIndex) _
-                                            + GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeMaintenance, StartWithTagOrIndex)
+                                            + GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeMaintenance, StartWithTagOrIndex) _
+                                            + GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeDowntime, StartWithTagOrIndex) _
+                                            + GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), optobjCostTypeEnum.optobjCostTypeOperation, StartWithTagOrIndex)
                                 Case Is = "Total Flow Volume"
                                     eCostParam = optobjCostTypeEnum.optobjCostTypeFlowVolume
                                 Case Is = "Inner Surface Area"
@@ -565,7 +569,7 @@ Partial Friend Class ExcelExportManager
                             ' The summed entries are skipped here so their total is not
                             ' overwritten by a single cost type.
                             Select Case CostReportOutputParams(ParamIDList(L)).OutputCtrlName
-                                Case Is = "Subtotal of Non-Recurring Costs", "Total Cost for Object"
+                                Case Is = "Subtotal of Non-Recurring Costs", "Subtotal of Recurring Costs", "Total Cost for Object"
                                 Case Else
                                     Dvalue = GetSingleExcelExportValue(IncrementBy, .SourceObjectType, OutputTagList.Keys(jrow), OutputTagList.Values(jrow), eCostParam, StartWithTagOrIndex)
                             End Select
@@ -580,7 +584,18 @@ Partial Friend Class ExcelExportManager
                             ' If a replacement value can be calculated, it is scaled. Otherwise
                             ' the marker's text is written in place of a number.
                             If CalculateSingleExcelExportValue(ExportItem.SourceObjectType, OutputTagList.Values(jrow), ParamIDList(L), UnitsList(L), StartWithTagOrIndex, Dvalue) Then
-                                Dvalue = Dvalue * MultFactor
+                                If IsPressGauge Then
+                                    If Not IsPressAbsolute(UnitsList(L)) Then
+                                        refPOut = SystemData.PAmbientPSIA
+                                    Else
+                                        refPOut = 0
+                                    End If
+                                    Dvalue = ConvertPressure(Dvalue, "", UnitsList(L), refPOut)
+                                ElseIf IsTempGauge Then
+                                    Dvalue = ConvertTemperature(Dvalue, "", UnitsList(L))
+                                Else
+                                    Dvalue = Dvalue * MultFactor
+                                End If
                             Else
                                 SpecialText = GetSpecialOutputText(Dvalue)
                             End If
