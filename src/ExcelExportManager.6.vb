@@ -73,6 +73,7 @@ Partial Friend Class ExcelExportManager
         Dim GraphChart As System.Windows.Forms.TreeNode = FindTreeNodeByText(GlobalDeclarations.FORMMDI.GraphList.lst_Current, ExportItem.GraphListName)
         If GraphChart Is Nothing Then
             AddError("The graph " & ExportItem.GraphListName & " could not be found.")
+            GlobalDeclarations.FORMMDI.GraphList.GraphProcessEnd(True, False)
             Exit Sub
         Else
             ' Selecting the node can throw. That case is reported the same as a missing graph.
@@ -81,6 +82,7 @@ Partial Friend Class ExcelExportManager
                 GlobalDeclarations.FORMMDI.GraphList.lst_Current.SelectedNode = GraphChart
             Catch
                 AddError("The graph " & ExportItem.GraphListName & " could not be found.")
+                GlobalDeclarations.FORMMDI.GraphList.GraphProcessEnd(True, False)
                 Exit Sub
             End Try
         End If
@@ -128,9 +130,11 @@ Partial Friend Class ExcelExportManager
                 If ExportItemIsIdentical Then
                     ' The first series records its X values. Each later series must use only X
                     ' values from that set. Otherwise the graph switches to an X/Y column pair per
-                    ' series, and the check stops for the remaining series. Only membership is
-                    ' tested, so a later series with fewer points still counts as identical.
+                    ' series, and the check stops for the remaining series. A later series must
+                    ' also have as many points as the first.
+                    Dim PointCount As Integer = 0
                     For Each Coordinate As KeyValuePair(Of Integer, PointF) In series
+                        PointCount += 1
                         Dim xKey As Integer = Coordinate.Key
                         Dim xCoordinate As PointF = Coordinate.Value
                         If CBool(XIndexList) Then
@@ -142,6 +146,9 @@ Partial Friend Class ExcelExportManager
                             ListOfXValues.Add(xCoordinate.X)
                         End If
                     Next
+                    If CBool(XIndexList) AndAlso ExportItemIsIdentical AndAlso PointCount <> ListOfXValues.Count Then
+                        ExportItemIsIdentical = False
+                    End If
                     XIndexList = True
                 End If
 
