@@ -89,7 +89,7 @@ Partial Friend Class DBCreate_Cost_Form
 		Dim HasMaintenance As Boolean = False
 		Dim xlCell As Microsoft.Office.Interop.Excel.Range
 		' A repeated cost heading stops the import here, before any database change.
-		For ColNum As Integer = 4 To MaterialCostCategories.Length
+		For ColNum As Integer = 1 To MaterialCostCategories.Length
 			xlCell = xlSheet.Cells(ActiveRow, ColNum)
 			Dim Category As String = If(xlCell.Value() Is Nothing, "", xlCell.Value().ToString())
 			Select Case Category
