@@ -593,6 +593,13 @@ ERROR_HANDLER:
         If JctGridChanged Then Call UpdateJunctionCosts()
         If AddLossGridChanged Then Call UpdateAddLossCosts()
 
+        Dim FoundIndex As Integer = CostDB.GetScaleTableIndex("", NewName)
+        If FoundIndex > 0 And FoundIndex <> CostDB.GetScaleTableIndex("", TableName) Then
+            ErrMsg = "That name already exists. Please enter a different name."
+            Common_Mod.ShowMessage(ErrMsg, Global.System.Windows.Forms.MessageBoxButtons.OK, Global.System.Windows.Forms.MessageBoxIcon.Exclamation, Me)
+            Exit Sub
+        End If
+
         CostDB.RenameScaleTable("", TableName, NewName)
         ' The list, the cost manager and all three grids are renamed together, so no place keeps
         ' the old name.
