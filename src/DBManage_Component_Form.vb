@@ -396,7 +396,7 @@ Partial Class DBManage_Component_Form
 		If eventArgs.Modifiers = System.Windows.Forms.Keys.Control And eventArgs.KeyCode = System.Windows.Forms.Keys.K Then
 			'Zoom Test Braces
 		ElseIf KeyCode = System.Windows.Forms.Keys.F1 Then 
-			KeyCode = 0
+			eventArgs.SuppressKeyPress = True
         End If
 	End Sub
 	
