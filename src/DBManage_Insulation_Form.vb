@@ -352,7 +352,7 @@ Friend Class DBManage_Insulation_Form
         ElseIf (KeyCode = System.Windows.Forms.Keys.F10) And Not EXE_Mode Then
             BTN_EditInsulationConstants.Enabled = Not BTN_EditInsulationConstants.Enabled
         ElseIf KeyCode = System.Windows.Forms.Keys.F1 Then
-            KeyCode = 0
+            eventArgs.SuppressKeyPress = True
         End If
     End Sub
     Private Sub InsulationEditListForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
