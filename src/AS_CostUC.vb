@@ -559,7 +559,7 @@ Partial Friend Class AS_CostUC
                 TXT_EnergyCost.BackColor = HColor
             End If
         ElseIf KeyCode = Windows.Forms.Keys.F1 Then
-            KeyCode = 0
+            eventArgs.SuppressKeyPress = True
         End If
 
 
