@@ -228,7 +228,7 @@ Partial Public Class CheckValveForceBalance_Form
                 End If
 
             Case CInt(System.Windows.Forms.Keys.F1)
-                KeyCode = 0
+                eventArgs.SuppressKeyPress = True
 
         End Select
     End Sub
