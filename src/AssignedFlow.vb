@@ -3050,12 +3050,12 @@ ErrorHandler:
                 ' Splitting leaves a last piece after the final line break, so the loop stops at
                 ' Count - 2 and skips it. Each piece loses its first two characters before it is
                 ' stored as an undefined property entry.
-                Dim ErrorList_Array = ErrorList.Split(vbCrLf)
+                Dim ErrorList_Array = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 For i = 0 To ErrorList_Array.Count - 2
                     mvarNumPropDefs = mvarNumPropDefs + 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = ErrorList_Array(i).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(ErrorList_Array(i), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
