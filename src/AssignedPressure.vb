@@ -3823,12 +3823,12 @@ Friend Class AssignedPressure
                 End If
             End If
             If ErrorList.Length > 0 Then
-                Dim strCnt As String() = ErrorList.Split(vbCr)
+                Dim strCnt As String() = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 For ii As Integer = 0 To strCnt.Count - 2
                     mvarNumPropDefs += 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = strCnt(ii).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(strCnt(ii), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
