@@ -3404,17 +3404,16 @@ Friend Class Branch
 
             'Transform the error list into Property Defined variables
             If 0 < ErrorList.Length Then ' Issues have occured so add them
-                ' The text is split on CR. Count - 2 skips the empty piece after the final CR.
-                ' Substring(2) then drops two leading characters from each piece; for the first
-                ' piece these are the Chr(149) and the space.
-                Dim issues() As String = ErrorList.Split(ChrW(13))
+                ' The text is split on vbCrLf. Count - 2 skips the empty piece after the last one.
+                ' Mid then drops the Chr(149) and the space from each piece.
+                Dim issues() As String = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 For i As Integer = 0 To issues.Count - 2
                     mvarNumPropDefs = mvarNumPropDefs + 1
                     ' Unlike JctConnectionsOK and JctPropertiesOK, this writer grows the arrays
                     ' itself, so any number of issues fits.
                     ReDim Preserve mvarPropDefString(0 To mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(0 To mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = issues(i).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(issues(i), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
