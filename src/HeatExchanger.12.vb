@@ -550,15 +550,15 @@ Partial Class HeatExchanger
             End If
 
             If ErrorList.Length > 0 Then
-                Errors = ErrorList.Split(Chr(13))
-                ' Each message is taken to end in Chr(13), so the last piece of the split is
+                Errors = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
+                ' Each message is taken to end in vbCrLf, so the last piece of the split is
                 ' skipped.
                 For i = 0 To Errors.Count - 2
                     'Store the - property not defined message 
                     mvarNumPropDefs += 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = Errors(i).Substring(2)          'Remove the carriage return
+                    mvarPropDefString(mvarNumPropDefs) = Mid(Errors(i), 3)          'Remove the bullet and space
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next i
             End If
