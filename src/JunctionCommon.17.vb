@@ -146,7 +146,7 @@ Partial Friend Class JunctionCommon
 
             'Break down error list from junction type into array for use in design alerts
             If ErrorListAtJunctionType.Length > 0 Then
-                Dim errlist() As String = ErrorListAtJunctionType.Split(vbNewLine)
+                Dim errlist() As String = ErrorListAtJunctionType.Split(New String() {vbNewLine}, StringSplitOptions.None)
                 ' Every message ends with a line break, so the piece after the last break holds no
                 ' message and the loop stops before it.
                 For i As Integer = 0 To errlist.Count - 2
@@ -154,7 +154,7 @@ Partial Friend Class JunctionCommon
                     mvarNumPropDefs += 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = errlist(i).Substring(2) 'take off the new line and bullet
+                    mvarPropDefString(mvarNumPropDefs) = Mid(errlist(i), 3) 'take off the bullet and space
                     mvarPropDefStatus(mvarNumPropDefs) = modError
                 Next
             End If
