@@ -3926,7 +3926,7 @@ Friend Class Orifice
             'The specific error strings above end with a return. We first split the list into an array, then add data to mvarPropDefString and set mvarPropDefStatus to 0
             If ErrorList.Length > 0 Then
                 Dim ErrorArray() As String
-                ErrorArray = ErrorList.Split(vbCrLf)
+                ErrorArray = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 For i = 0 To ErrorArray.Count - 2 'Last entry avoided because it is empty since splitting on vbCrLf
                     mvarNumPropDefs = mvarNumPropDefs + 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
@@ -3934,7 +3934,7 @@ Friend Class Orifice
                     ' Each error line starts with a bullet and a space, which are dropped for the
                     ' status text. Text already in ErrorList from the caller is split and added as
                     ' well.
-                    mvarPropDefString(mvarNumPropDefs) = ErrorArray(i).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(ErrorArray(i), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
