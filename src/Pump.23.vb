@@ -480,15 +480,15 @@ Partial Friend Class Pump
             End If
 
             ' Every line of ErrorList is added to the property definitions, including lines the
-            ' caller passed in. Splitting on CR leaves an empty last piece after the final vbCrLf,
+            ' caller passed in. Splitting on vbCrLf leaves an empty last piece after the final one,
             ' which the Count - 2 bound skips.
             If ErrorList.Length > 0 Then
-                Dim ErrorLines() As String = ErrorList.Split(CChar(vbCr))
+                Dim ErrorLines() As String = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 For iLine As Integer = 0 To ErrorLines.Count - 2
                     mvarNumPropDefs = mvarNumPropDefs + 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = ErrorLines(iLine).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(ErrorLines(iLine), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
