@@ -362,15 +362,15 @@ Partial Friend Class ReliefValve
                 ' ErrorList is ByRef, so entries the caller passed in are added to the property
                 ' definitions again along with the new ones. The last split element follows the
                 ' final line break and is empty, hence Count - 2.
-                Dim s() As String = ErrorList.Split(vbCrLf)
+                Dim s() As String = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 For i As Integer = 0 To s.Count - 2
                     mvarNumPropDefs += 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
 
-                    ' Substring(2) strips the bullet and space prefix. Entries start at index 1,
+                    ' Mid strips the bullet and space prefix. Entries start at index 1,
                     ' and every status is set to 0.
-                    mvarPropDefString(mvarNumPropDefs) = s(i).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(s(i), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
