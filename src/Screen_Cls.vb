@@ -3286,14 +3286,14 @@ Friend Class Screen_Cls
             If ErrorList.Length > 0 Then
                 ' Every message, including any already in ErrorList on entry, becomes an undefined
                 ' property entry. Each message ends in vbCrLf, so the last piece of the split
-                ' holds no message and is skipped. Substring(2) drops the first two characters of
+                ' holds no message and is skipped. Mid drops the first two characters of
                 ' each piece.
-                tempArray = ErrorList.Split(ControlChars.Cr)
+                tempArray = ErrorList.Split(New String() {ControlChars.CrLf}, StringSplitOptions.None)
                 For count = 0 To tempArray.Count - 2
                     mvarNumPropDefs += 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = tempArray(count).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(tempArray(count), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
