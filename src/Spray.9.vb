@@ -446,7 +446,7 @@ Partial Friend Class Spray
             ' Every line in ErrorList is recorded, including lines that were there before this
             ' call. mvarNumPropDefs is never reset, so entries build up across calls.
             If ErrorList.Length > 0 Then
-                Dim tokens = ErrorList.Split(vbNewLine)
+                Dim tokens = ErrorList.Split(New String() {vbNewLine}, StringSplitOptions.None)
                 ' Count - 2 leaves out the last token, which is the empty text after the final
                 ' newline.
                 Dim numReady = tokens.Count - 2
@@ -456,7 +456,7 @@ Partial Friend Class Spray
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
                     ' Drops the first two characters of each line, matching the bullet-and-space
                     ' prefix used on the message above.
-                    mvarPropDefString(mvarNumPropDefs) = tokens(index).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(tokens(index), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
