@@ -95,7 +95,7 @@ Partial Friend Class Tank
             ' must not be Nothing, or this throws and the result is False.
             If ErrorList.Length > 0 Then
                 'add property definition errors
-                AllErrors = ErrorList.Split(vbCrLf)
+                AllErrors = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 ' Stops one short of the last piece, so each error must end with the separator or
                 ' the final error is not recorded.
                 For i As Integer = 0 To AllErrors.Count - 2
@@ -104,7 +104,7 @@ Partial Friend Class Tank
                     ' 0 stays unused.
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = AllErrors(i).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(AllErrors(i), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
