@@ -2868,14 +2868,14 @@ Friend Class ThreeWayValve
                 End If
             End If
             If ErrorList.Length > 0 Then
-                Dim lines() As String = ErrorList.Split(vbCrLf)
+                Dim lines() As String = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 ' The last piece, after the final line break, holds no issue and is skipped.
                 For linenum As Integer = 0 To lines.Count - 2
                     mvarNumPropDefs += 1
                     ' Unlike JctConnectionsOK and JctPropertiesOK, this grows the arrays, so
                     ' it is not bound by the ten slots set on reset.
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs), mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = lines(linenum).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(lines(linenum), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
