@@ -637,7 +637,7 @@ Partial Friend Class Valve
                 If PctOpen = 0 And Not Parent.SpecialCondition = GlobalDeclarations.SpecCondEnum.SPECIAL_CLOSED Then
                     IsConsistent = False
                     ' Each entry is a bullet character, a space, the message and CrLf. The
-                    ' Substring(2) below relies on that two-character prefix.
+                    ' Mid(..., 3) below relies on that two-character prefix.
                     ErrorList = ErrorList & Chr(149) & " The Special Conditions must be set to Closed when the Open Percentage is 0%." & vbCrLf
                 End If
             End If
@@ -653,7 +653,7 @@ Partial Friend Class Valve
             End If
             If ErrorList.Length > 0 Then
                 'build proper string array
-                Dim SubString() As String = ErrorList.Split(ControlChars.CrLf)
+                Dim SubString() As String = ErrorList.Split(New String() {ControlChars.CrLf}, StringSplitOptions.None)
                 ' Stops at Count - 2 so the piece after the final line break is skipped.
                 For i As Integer = 0 To SubString.Count - 2
                     ' These arrays are 1-based and slot 0 is unused. Entries accumulate across
@@ -661,7 +661,7 @@ Partial Friend Class Valve
                     mvarNumPropDefs += 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = SubString(i).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(SubString(i), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
             End If
