@@ -3210,12 +3210,12 @@ Friend Class Venturi
             ' space) are dropped, and the last split part, after the final line break, is skipped.
             If ErrorList.Length > 0 Then
                 Dim mList() As String
-                mList = ErrorList.Split(vbNewLine)
+                mList = ErrorList.Split(New String() {vbNewLine}, StringSplitOptions.None)
                 For i = 0 To mList.Count - 2
                     mvarNumPropDefs += 1
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
-                    mvarPropDefString(mvarNumPropDefs) = mList(i).Substring(2)
+                    mvarPropDefString(mvarNumPropDefs) = Mid(mList(i), 3)
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next i
             End If
