@@ -370,7 +370,7 @@ Partial Friend Class AssignedFlow_Form
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
             QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
-            LoadCustomData(Me.CMB_CustomList, 5)
+            LoadCustomData(Me.CMB_CustomList, SpecificJctTypeEnum.Transient_Flow_Jct)
             LoadFlag = False
 
             Exit Sub
