@@ -113,7 +113,7 @@ Partial Friend Class Branch_Form
 
             LoadFlag = True
 
-            LoadCustomData(CMB_CustomList, 5)
+            LoadCustomData(CMB_CustomList, 1)
 
             LoadFlag = False
         ElseIf CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then
