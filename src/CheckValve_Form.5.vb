@@ -783,7 +783,7 @@ Partial Friend Class CheckValve_Form
 		If Not LoadFlag And CMB_CustomList.Text = "What is this?" Then
 			HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 			LoadFlag = True
-			Call LoadCustomData(CMB_CustomList, 5)
+			Call LoadCustomData(CMB_CustomList, FormTypeEnum.eForm_CheckValve)
 			LoadFlag = False
 			Exit Sub
 		End If
