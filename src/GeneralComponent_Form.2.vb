@@ -559,7 +559,7 @@ Partial Friend Class GeneralComponent_Form
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
             HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
-            LoadCustomData(CMB_CustomList, 5)
+            LoadCustomData(CMB_CustomList, 20)
             LoadFlag = False
         Else
             If CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then
