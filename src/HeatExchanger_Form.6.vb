@@ -635,7 +635,7 @@ Partial Friend Class HeatExchanger_Form
             'equals false line until after LoadCustomData has exited.
             QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
-            LoadCustomData(CMB_CustomList, 5)
+            LoadCustomData(CMB_CustomList, 15)
             LoadFlag = False
 
         ElseIf CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then
