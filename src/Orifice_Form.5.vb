@@ -418,7 +418,7 @@ Partial Friend Class Orifice_Form
 
             'reset combo box
             LoadFlag = True
-            LoadCustomData(CMB_CustomList, 5)
+            LoadCustomData(CMB_CustomList, 12)
             LoadFlag = False
             Exit Sub
         ElseIf CType(CMB_CustomList, ComboBox).Text = "(None)" Or CType(CMB_CustomList, ComboBox).SelectedIndex < 0 Then
