@@ -851,7 +851,7 @@ Partial Friend Class Separator_Form
             If CMB_CustomList.Text = "What is this?" Then
                 QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
                 LoadFlag = True
-                LoadCustomData(CMB_CustomList, 5)
+                LoadCustomData(CMB_CustomList, 26)
                 LoadFlag = False
                 Exit Sub
             End If
