@@ -303,7 +303,7 @@ Partial Friend Class Spray_Form
 			If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
 				QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 				LoadFlag = True
-				Call LoadCustomData(CMB_CustomList, 5)
+				Call LoadCustomData(CMB_CustomList, 16)
 				LoadFlag = False
 				Exit Sub
 			ElseIf CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then
