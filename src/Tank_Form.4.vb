@@ -405,7 +405,7 @@ Partial Friend Class Tank_Form
                 QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
                 LoadFlag = True
 
-                Junction_Mod.LoadCustomData(Me.CMB_CustomList, 5)
+                Junction_Mod.LoadCustomData(Me.CMB_CustomList, 2)
 
                 LoadFlag = False
 
