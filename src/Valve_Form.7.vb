@@ -225,7 +225,7 @@ ExitSub:
             If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
                 HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
                 LoadFlag = True
-                Junction_Mod.LoadCustomData(CMB_CustomList, 5)
+                Junction_Mod.LoadCustomData(CMB_CustomList, 8)
                 LoadFlag = False
                 Exit Sub
             End If
