@@ -18,7 +18,7 @@ Partial Friend Class Venturi_Form
 			If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
 				HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 				LoadFlag = True
-				LoadCustomData(CMB_CustomList, 5)
+				LoadCustomData(CMB_CustomList, 13)
 				LoadFlag = False
 				Exit Sub
 			End If
