@@ -119,6 +119,7 @@ Partial Friend Class Bend_Form
     Private Sub BTN_SizingSummary_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SizingSummary.Click
         Dim Form As New CostSummary_Form
         Form.ShowDialog(Me)
+        Form.Dispose()
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
         QuateBex(HelpEnum.Bend_Specifications_Window).OpenHelpFile()
@@ -315,7 +316,7 @@ Partial Friend Class Bend_Form
             ' The list is reloaded with LoadFlag set, so repopulating it does not re-enter this
             ' handler.
             LoadFlag = True
-            Call LoadCustomData(CMB_CustomList, 5)
+            Call LoadCustomData(CMB_CustomList, 6)
             LoadFlag = False
         ElseIf CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then
             Exit Sub
