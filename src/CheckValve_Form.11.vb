@@ -543,6 +543,7 @@ Partial Friend Class CheckValve_Form
 
         CostSumObj = New CostSummary_Form
         CostSumObj.ShowDialog(Me)
+        CostSumObj.Dispose()
 
     End Sub
 
