@@ -139,6 +139,7 @@ Partial Friend Class Orifice_Form
         Dim cForm As CostSummary_Form = New CostSummary_Form
         ' The summary is modal and owned by this form.
         cForm.ShowDialog(Me)
+        cForm.Dispose()
 
     End Sub
     Private Sub BTN_SetJctCost_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_SetJctCost.Click
