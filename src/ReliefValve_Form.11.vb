@@ -365,6 +365,7 @@ Partial Friend Class ReliefValve_Form
     Private Sub BTN_SizingSummary_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_SizingSummary.Click
         Dim CostForm As New CostSummary_Form
         CostForm.ShowDialog(Me)
+        CostForm.Dispose()
     End Sub
 
     Private Sub BTN_SetJctCost_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_SetJctCost.Click
