@@ -638,6 +638,7 @@ Partial Friend Class Screen_Form
         Dim NewCostSummary_Form As New CostSummary_Form
 
         NewCostSummary_Form.ShowDialog(Me)
+        NewCostSummary_Form.Dispose()
 
     End Sub
 
