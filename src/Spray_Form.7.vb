@@ -122,6 +122,7 @@ Partial Friend Class Spray_Form
 
         Dim CostSummaryFormObj As CostSummary_Form = New CostSummary_Form
         Call CostSummaryFormObj.ShowDialog(Me)
+        CostSummaryFormObj.Dispose()
 
     End Sub
 	
