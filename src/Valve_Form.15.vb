@@ -96,6 +96,7 @@ Partial Friend Class Valve_Form
         Dim sumForm As CostSummary_Form
         sumForm = New CostSummary_Form
         sumForm.ShowDialog(Me)
+        sumForm.Dispose()
 
     End Sub
     Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
