@@ -647,6 +647,7 @@ Partial Friend Class Venturi_Form
         Dim noname As CostSummary_Form
         noname = New CostSummary_Form()
         noname.ShowDialog(Me)
+        noname.Dispose()
     End Sub
     Private Sub BTN_SetJctCost_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_SetJctCost.Click
 
