@@ -421,7 +421,7 @@ ErrorPlaceAdd:
         Dim UserLibPos As Integer = GetDBIndex(UserDataLib)
         ' The target defaults to the user data library. A fluid that already carries a DBSourceNum
         ' is written back to that library instead.
-        If Not FileExists(UserData_FileName) Or UserLibPos = 0 Then
+        If Not FileExists(UserData_FileName) Then
             'Create the file
             Dim CreateUnit As Integer = FreeFile()
             FileOpen(CreateUnit, UserData_FileName, OpenMode.Output)
@@ -429,7 +429,7 @@ ErrorPlaceAdd:
         End If
         If FluidObj.DBSourceNum > 0 Then UserLibPos = FluidObj.DBSourceNum
         Dim ReadUnit As Integer = FreeFile()
-        FileOpen(ReadUnit, ComponentData.DatabaseObj(UserLibPos).FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        FileOpen(ReadUnit, If(UserLibPos > 0, ComponentData.DatabaseObj(UserLibPos).FileName, UserData_FileName), OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
         ' The section header is taken from database object 1 whichever library is being rewritten.
         ' Under Option Compare Text the comparison ignores case.
         While FluidName.Trim <> ComponentData.DatabaseObj(1).GetDBSectionHeader(1, False) And Not EOF(ReadUnit)
@@ -478,7 +478,7 @@ ErrorPlaceAdd:
         FileClose(FileUnit)
         FileClose(ReadUnit)
         'Replace file with new one
-        FileCopy(NewFileName, ComponentData.DatabaseObj(UserLibPos).FileName)
+        FileCopy(NewFileName, If(UserLibPos > 0, ComponentData.DatabaseObj(UserLibPos).FileName, UserData_FileName))
         Kill(NewFileName)
         ' The backup runs only after the library file has been replaced, so it captures the file
         ' with the new fluid.
