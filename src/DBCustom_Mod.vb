@@ -425,6 +425,7 @@ EarlyExit:
 
 Begin_Error:
 		' Errors are reported as ListErrFlag 1 with no items.
+		If SourceFileNum = 0 Then FileClose(TargetFileNum)
 		ListErrFlag = 1
 		NumberOfItems = 0
 		FittingLossItem = Nothing
