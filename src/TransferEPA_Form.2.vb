@@ -131,11 +131,12 @@ Partial Friend Class TransferEPA_Form
                                 Dim jtext As String
                                 Dim jbranch As Integer
                                 If EPANetFile.HasAlphaCharacters(s(0)) Then
-                                    ' A last field longer than two characters becomes the
-                                    ' junction text without its first character. For example,
+                                    ' A last field that starts with ";" and is longer than two
+                                    ' characters becomes the junction text without its first
+                                    ' character. For example,
                                     ' ";Main" gives "Main". Otherwise the text is "Branch "
                                     ' plus the ID.
-                                    If s(s.Length - 1).Length > 2 Then
+                                    If s(s.Length - 1).Length > 2 AndAlso s(s.Length - 1).StartsWith(";") Then
                                         jtext = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 1)
                                     Else
                                         jtext = "Branch " & s(0)
@@ -146,7 +147,7 @@ Partial Friend Class TransferEPA_Form
                                     jbranch = JCTDictionary(s(0))
                                     epa_file.AddJct(CStr(jtext), jbranch, CDbl(s(1)), CDbl(s(2)), 0, s(0))
                                 Else
-                                    If s(s.Length - 1).Length > 2 Then
+                                    If s(s.Length - 1).Length > 2 AndAlso s(s.Length - 1).StartsWith(";") Then
                                         jtext = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 1)
                                     Else
                                         jtext = "Branch " & s(0)
@@ -416,13 +417,13 @@ Partial Friend Class TransferEPA_Form
                                 If line.Substring(0, 1) = ";" Then
                                     line = line.Remove(0, 1)
                                     Dim s As String() = line.Split({" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
-                                    ' An ";ID" comment with only one word after it raises an
-                                    ' index error on s(2). With no words after it, both labels
-                                    ' are cleared.
+                                    ' An ";ID" comment with only one word after it leaves the
+                                    ' name empty. With no words after it, both labels are
+                                    ' cleared.
                                     If s(0).ToUpper = "ID" Then
                                         If s.Length > 1 Then
                                             JCTextType = s(1)
-                                            JCTextName = s(2)
+                                            JCTextName = If(s.Length > 2, s(2), "")
                                         Else
                                             JCTextType = ""
                                             JCTextName = ""
