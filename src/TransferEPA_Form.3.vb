@@ -97,6 +97,7 @@ Partial Friend Class TransferEPA_Form
 
             ' Only roughness types 0 and 3 are counted. Index 0 of PipeObj is not used.
             For i = 1 To PipeObj.Length - 1
+                If PipeObj(i) Is Nothing Then Continue For
                 Select Case PipeObj(i).RoughnessType
                     Case 0
                         friction(frictionModels.frictionAbsolute) += 1
@@ -165,6 +166,7 @@ Partial Friend Class TransferEPA_Form
             '----Write Junction Section----
             For i = 1 To JctObj.Length - 1
                 Junction = JctObj(i)
+                If Junction Is Nothing Then Continue For
                 ' Type codes in these ranges go to the branches below. A code in range that no
                 ' branch handles, such as 2 or 12, gets no junction line from this loop. Any other
                 ' non-null junction goes to the ElseIf and is written with its elevation in feet.
@@ -193,7 +195,7 @@ Partial Friend Class TransferEPA_Form
                         End If
                     End If
                     If Junction.JctType = 3 Then
-                        EPA_Info.AddReservoir(Junction.Number, Junction.JFlowKnown.Flow, 0)
+                        EPA_Info.AddJct(Junction.Name, Junction.Number, Math.Round(Junction.Elevation * Convert_To_Feet(Junction.ElevationUnits), 2), Junction.JFlowKnown.Flow, 0, "")
                     End If
                     If Junction.JctType = 4 Then
                         EPA_Info.AddReservoir(Junction.Number, Junction.JPresKnown.Pressure, 0)
@@ -269,6 +271,7 @@ Partial Friend Class TransferEPA_Form
                             Case 3
                                 ShowMsg("Export Error  - Constant Pressure Drop Valve is not supported by EPANET")
                                 EPA_Info.AddJct(Junction.Name, Junction.Number, 0, 0, 0, "")
+                                Continue For
                         End Select
 
                         AddUpstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
@@ -289,13 +292,14 @@ Partial Friend Class TransferEPA_Form
                         AddUpstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
                         pipeID = Math.Round(PipeObj(Junction.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(Junction.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
-                        pipeRoughness = PipeObj(Junction.GetUpstreamPipeIndex(False)).Roughness
+                        If PipeObj(Junction.GetUpstreamPipeIndex(False)).RoughnessType = 0 Then pipeRoughness = Math.Round(PipeObj(Junction.GetUpstreamPipeIndex(False)).Roughness * Convert_To_Feet(PipeObj(Junction.GetUpstreamPipeIndex(False)).RoughnessUnits), 4) Else pipeRoughness = PipeObj(Junction.GetUpstreamPipeIndex(False)).Roughness
                         pipeLoss = Junction.JCheckValve.LossValueUser
 
                         If JctObj(PipeObj(Junction.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
                             ' The check valve is written as a pipe with CV status and length 1,
                             ' taking its diameter and roughness from the upstream pipe.
                             EPA_Info.AddPipe(nextOptionPipeNumber, JctObj(PipeObj(Junction.GetUpstreamPipeIndex(False)).UpstreamJctIndex).Number, JctObj(PipeObj(Junction.GetDownstreamPipeIndex).DownstreamJctIndex).Number, 1, pipeID, pipeRoughness, pipeLoss, EPA_PipeStatus.CV, False, False, "", "", "", "")
+                            nextOptionPipeNumber += 1
                         Else
                             EPA_Info.AddPipe(nextOptionPipeNumber, nextOpenJctNumber - 1, nextOpenJctNumber, 1, pipeID, pipeRoughness, pipeLoss, EPA_PipeStatus.CV, False, False, "", "", "", "")
                             nextOptionPipeNumber += 1
@@ -335,7 +339,7 @@ Partial Friend Class TransferEPA_Form
             ' written as tanks in the next loop.
             For i = 1 To JctObj.Length - 1
                 Junction = JctObj(i)
-                If Not Junction.JTank Is Nothing Then
+                If Not Junction Is Nothing AndAlso Not Junction.JTank Is Nothing Then
                     If Junction.JTank.TankType = 0 Then
                         ' Reservoir head is converted to feet of water to match the GPM units set
                         ' in the options.
@@ -347,7 +351,7 @@ Partial Friend Class TransferEPA_Form
 
             For i = 1 To JctObj.Length - 1
                 Junction = JctObj(i)
-                If Not Junction.JTank Is Nothing Then
+                If Not Junction Is Nothing AndAlso Not Junction.JTank Is Nothing Then
                     If Junction.JTank.TankType <> 0 Then
                         If Junction.JTank.UseTankVolumeData = 1 Then
                             dataSet = Junction.JTank.TankVolumeData
@@ -383,7 +387,7 @@ Partial Friend Class TransferEPA_Form
                 Junction = JctObj(i)
                 ' Only type 16 produces an emitter. Loss types 0 and 1 both write LossValue
                 ' unchanged, and any other loss type becomes a plain junction.
-                If Junction.JctType = 12 Then
+                If Junction Is Nothing OrElse Junction.JctType = 12 Then
                     Continue For
                 ElseIf Junction.JctType = 16 Then
                     If Junction.JSpray.LossType = 0 Then
