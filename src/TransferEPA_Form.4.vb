@@ -104,25 +104,30 @@ Partial Friend Class TransferEPA_Form
                 End Select
 
                 Dim lastvertexnumber As Integer
+                Dim VertID As Integer
 
                 ' The pump's Number may already be the renumbered value, but vertices are stored
                 ' under the old identifier, so the search has to use the pre-correction key.
                 If jctcorrections.ContainsValue(pumpsEPA(i).Number) Then     'see if the pump in the original line has a correction
                     If HasAlphaCharacters(GetKeyFromValue(jctcorrections, pumpsEPA(i).Number)) Then  'if so see if it was corrected from Letters in the sheet to a number
                         'we have to use the name as the number is the original position in the sheet
-                        lastvertexnumber = GetLastVertexForPump_or_ValveFromID(import, jctcorrections(pumpsEPA(i).Name))
+                        VertID = jctcorrections(pumpsEPA(i).Name)
                     Else        'if not, than it was simpl corrected from duplicate pump number or negative to a "fixed" number and we can use the original number for this search
                         ' The key has no letters, so it is converted to an Integer and used as the
                         ' old number for the vertex search.
-                        lastvertexnumber = GetLastVertexForPump_or_ValveFromID(import, GetKeyFromValue(jctcorrections, pumpsEPA(i).Number))
+                        VertID = CInt(GetKeyFromValue(jctcorrections, pumpsEPA(i).Number))
                     End If
                 Else        'the pump number was unchanged, do a normal search
-                    lastvertexnumber = GetLastVertexForPump_or_ValveFromID(import, pumpsEPA(i).Number)
+                    VertID = pumpsEPA(i).Number
                 End If
+                lastvertexnumber = GetLastVertexForPump_or_ValveFromID(import, VertID)
 
 
                 ' -1 means no vertex carries this ID, so the pump goes at the midpoint of its end
                 ' nodes. For example, (0,0) and (10,20) give (5,10).
+                If end_coord Is Nothing OrElse (lastvertexnumber = -1 AndAlso start_coord Is Nothing) Then
+                    Continue For
+                End If
                 If lastvertexnumber = -1 Then
                     'we have a pump with no vertex between start and end
                     newpoint = New PointF((end_coord.X + start_coord.X) / 2, (end_coord.Y + start_coord.Y) / 2)
@@ -158,18 +163,18 @@ Partial Friend Class TransferEPA_Form
                         Else
                             import.AddPipe(pipenum, jctsEPA(sindex).Number, pumpsEPA(i).Number, 1, pdiameter, proughness, pminorloss, EPA_PipeStatus.OPEN, False, True, "", "", "", "")
                             ' UpdateVertices must run before pipenum is incremented, so the
-                            ' vertices stored under the pump number are tied to the pipe just
+                            ' vertices stored under the pump's old id are tied to the pipe just
                             ' added.
-                            import.UpdateVertices(pumpsEPA(i).Number, pipenum)
+                            import.UpdateVertices(VertID, pipenum)
                             pipenum += 1
                         End If
                     Case EPA_JunctionTypes.Reservoir
                         import.AddPipe(pipenum, resvrsEPA(sindex).Number, pumpsEPA(i).Number, 1, pdiameter, proughness, pminorloss, EPA_PipeStatus.OPEN, False, True, "", "", "", "")
-                        import.UpdateVertices(pumpsEPA(i).Number, pipenum)
+                        import.UpdateVertices(VertID, pipenum)
                         pipenum += 1
                     Case EPA_JunctionTypes.Tank
                         import.AddPipe(pipenum, tanksEPA(sindex).Number, pumpsEPA(i).Number, 1, pdiameter, proughness, pminorloss, EPA_PipeStatus.OPEN, False, True, "", "", "", "")
-                        import.UpdateVertices(pumpsEPA(i).Number, pipenum)
+                        import.UpdateVertices(VertID, pipenum)
                         pipenum += 1
                 End Select
 
@@ -182,16 +187,16 @@ Partial Friend Class TransferEPA_Form
                             downpipe.isUpstreamFormerLink = True
                         Else
                             import.AddPipe(pipenum, pumpsEPA(i).Number, jctsEPA(eindex).Number, 1, pdiameter, proughness, pminorloss, EPA_PipeStatus.OPEN, True, False, "", "", "", "")
-                            import.UpdateVertices(pumpsEPA(i).Number, pipenum)
+                            import.UpdateVertices(VertID, pipenum)
                             pipenum += 1
                         End If
                     Case EPA_JunctionTypes.Reservoir
                         import.AddPipe(pipenum, pumpsEPA(i).Number, resvrsEPA(eindex).Number, 1, pdiameter, proughness, pminorloss, EPA_PipeStatus.OPEN, True, False, "", "", "", "")
-                        import.UpdateVertices(pumpsEPA(i).Number, pipenum)
+                        import.UpdateVertices(VertID, pipenum)
                         pipenum += 1
                     Case EPA_JunctionTypes.Tank
                         import.AddPipe(pipenum, pumpsEPA(i).Number, tanksEPA(eindex).Number, 1, pdiameter, proughness, pminorloss, EPA_PipeStatus.OPEN, True, False, "", "", "", "")
-                        import.UpdateVertices(pumpsEPA(i).Number, pipenum)
+                        import.UpdateVertices(VertID, pipenum)
                         pipenum += 1
                 End Select
             End If
@@ -482,6 +487,9 @@ Partial Friend Class TransferEPA_Form
 
         For i = 1 To valves.Length - 1                              'We search second for Valves below the available junction number and change those numbers
             If valves(i).Number < avj Then
+                Do While IsSpecialNumberTaken(avj, valves, pumps)
+                    avj += 1
+                Loop
                 ' Dictionary.Add throws ArgumentException if this old number is already a key.
                 corrections.Add(valves(i).Number, avj)            'Add correction to corrections before converting number, store old num in Correction Key value new number in value
                 valves(i).Number = avj
@@ -494,6 +502,9 @@ Partial Friend Class TransferEPA_Form
         ' valves.
         For i = 1 To pumps.Length - 1                               'Third we check for pumps below the available junction number and change those numbers
             If pumps(i).Number < avj Then
+                Do While IsSpecialNumberTaken(avj, valves, pumps)
+                    avj += 1
+                Loop
                 corrections.Add(pumps(i).Number, avj)
                 pumps(i).Number = avj
                 avj += 1
@@ -501,6 +512,17 @@ Partial Friend Class TransferEPA_Form
         Next
 
     End Sub
+
+    Private Function IsSpecialNumberTaken(number As Integer, valves() As EPA_Valve, pumps() As EPA_Pump) As Boolean
+        Dim i As Integer
+        For i = 1 To valves.Length - 1
+            If valves(i).Number = number Then Return True
+        Next
+        For i = 1 To pumps.Length - 1
+            If pumps(i).Number = number Then Return True
+        Next
+        Return False
+    End Function
 
     Public Sub ShowMsg(txt As String)
         ' Each message is appended to Errortext on its own line.
