@@ -57,7 +57,7 @@ Partial Class ControlValve
                         End If
                     End If
                 Case 1 'PSV
-                    ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Valve Type", "Pressure Sustaining (PSV)", 0, 103, "")
+                    ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Valve Type", "Pressure Sustaining (PSV)", 0, 102, "")
                     If UnitsExist(ControlUnits) Then
                         If Stagnation = 0 Then
                             ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Control Pressure", ToSTR(ControlValue) & " " & GetCustomDisplayUnit(GetContolUnitFamily(ValveType), ControlUnits) & " (stagnation)", 0, 103, "")
@@ -66,10 +66,10 @@ Partial Class ControlValve
                         End If
                     End If
                 Case 2 'FCV
-                    ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Valve Type", "Flow Control (FCV)", 0, 103, "")
+                    ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Valve Type", "Flow Control (FCV)", 0, 102, "")
                     If UnitsExist(ControlUnits) Then ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Control Flow", ToSTR(ControlValue) & " " & GetCustomDisplayUnit(6, ControlUnits), 0, 103, "")
                 Case 3 'PDCV
-                    ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Valve Type", "Pressure Drop Control (PDCV)", 0, 103, "")
+                    ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Valve Type", "Pressure Drop Control (PDCV)", 0, 102, "")
                     If UnitsExist(ControlUnits) Then
                         ReadOnlyRow = AddCheckBoxGridRow(GEGrid, "Control Pressure Drop", ToSTR(ControlValue) & " " & GetCustomDisplayUnit(GetContolUnitFamily(ValveType), ControlUnits), 0, 103, "")
                     End If
@@ -312,6 +312,7 @@ End Function
         ' The array's upper bound is kept equal to the constraint count, so slot
         ' mvarNumConstraints is always a valid index.
         ReDim Preserve mvarConstraintName(mvarNumConstraints)
+        RemoveConstraint = True
 
     End Function
 
