@@ -645,7 +645,7 @@ Partial Friend Class ControlValve
                     ClipSB.Append(vbTab & "N/A")
                 Else
                     ' Yes means the characteristic table holds at least one row.
-                    If mvarOpenPctInfo.NumDataPoints > 0 Then
+                    If mvarOpenPctInfo IsNot Nothing AndAlso mvarOpenPctInfo.NumDataPoints > 0 Then
                         ClipSB.Append(vbTab & "Yes")
                     Else
                         ClipSB.Append(vbTab & "No")
