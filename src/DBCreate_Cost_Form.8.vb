@@ -445,13 +445,7 @@ Partial Friend Class DBCreate_Cost_Form
 
                 End If
             End If
-
-            ' Reached after No, after a successful save, or when no prompt was needed; pending
-            ' scale-table changes are no longer tracked.
-            ScaleTableGridChanged = False
         End If
-
-        CostDBSaved = True
 
         'Declare new DB Select object
         Dim SelectDBList As New DBSelect_Form
@@ -474,13 +468,23 @@ Partial Friend Class DBCreate_Cost_Form
         'Check if form was cancelled
         If FormWasCancelled(SelectDBList) Then
             ' Cancelling the selection leaves CostDBFilename unchanged and loads nothing.
+            SelectDBList.Dispose()
             Exit Sub
         End If
+
+        ' Reached after No, after a successful save, or when no prompt was needed; pending
+        ' scale-table changes are no longer tracked.
+        If CostDBLoaded = True Then
+            ScaleTableGridChanged = False
+        End If
+
+        CostDBSaved = True
 
         'Get selected database filename
         CostDBFilename = SelectDBList.SelectedDBFilename
 
         'Release SelectDBList
+        SelectDBList.Dispose()
         SelectDBList = Nothing
 
         'Load the selected database
