@@ -463,13 +463,13 @@ Class DeadEnd
 		If EXE_Mode = True Then On Error Resume Next
 		
 		TempJctDataBuilder.Append("")
-		BuildJctTypeData = TempJctDataBuilder.ToString()
 		If CustomJctDataOnly = False Then
 			' The field order must match ParseJctTypeData: sizing flag first, then cost library
 			' text.
 			TempJctDataBuilder.Append(","c & CDecimalWrite(ToSTR(mvarOptimizeFlag)))
 			TempJctDataBuilder.Append(","c & RemoveFluidComma(JctCostDBDesc, "", True))
 		End If
+		BuildJctTypeData = TempJctDataBuilder.ToString()
 	End Function
 	
 	Public Function FillJctTypePopUp(ByVal TypeFlag As Integer, ByRef Parent As JunctionCommon) As Object
