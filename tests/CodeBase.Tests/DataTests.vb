@@ -119,6 +119,34 @@ Public Class DataTests
         Assert.That(CStr(Read.BuildData()), [Is].EqualTo(Line))
     End Sub
 
+    ' A control valve's type data from a version 1 model file ends with its geometry (xT, Fd, Fl,
+    ' ID and its units), read once: the valve keeps its xT and leaves what follows on the line.
+    <Test>
+    Public Sub Version1ControlValveReadsItsGeometryOnce()
+        Dim Valve As New ControlValve
+        Dim Line As String = "2,1,0,50,psia,0.7,0.9,0.8,3,None,12"
+        Dim IPos As Integer = 1
+        Dim Log = RunWithDialogs(Sub() Valve.ParseJctTypeData(Line, IPos, 0, True, 1, 0))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Valve.FullOpenXt, [Is].EqualTo(0.7F))
+        Assert.That(IPos, [Is].EqualTo(Line.Length - 1))
+    End Sub
+
+    ' A venturi's data check records each message of the error list it is given (bullet, space,
+    ' text and a line break) as one undefined entry: the text alone, with no line feed or bullet left.
+    <Test>
+    Public Sub VenturiDataCheckRecordsEachMessageWhole()
+        Dim Jct As New Venturi
+        Dim ErrorList As String = Chr(149) & " First issue" & vbCrLf & Chr(149) & " Second issue" & vbCrLf
+        Jct.CheckDataConsistency(New JunctionCommon, ErrorList)
+        Dim Line As Integer = 0
+        Dim Entry As String = ""
+        Jct.GetPropertyDefinedString(Line, 2, True, Entry)
+        Assert.That(Entry, [Is].EqualTo("First issue"))
+        Jct.GetPropertyDefinedString(Line, 2, True, Entry)
+        Assert.That(Entry, [Is].EqualTo("Second issue"))
+    End Sub
+
     ' Builds, through the program's API as its parametric runs call it in-process, a new model of
     ' a tank and a dead end joined by one pipe on the workspace.
     Private Shared Function BuildOnePipeModel() As AFTAPI.AFTAPIService
@@ -160,5 +188,19 @@ Public Class DataTests
         Assert.That(Temp.Roughness, [Is].EqualTo(0.002F))
     End Sub
 
+
+    ' Issue 66 (cost libraries): a junction cost keeps the independent units it is added with, so
+    ' the library line written for it carries them, and a scale table it names as its size table
+    ' counts as used.
+    <Test>
+    Public Sub JunctionCostKeepsUnitsAndItsTableCountsAsUsed()
+        Dim Costs As New CostMgr
+        Costs.AddJctCost("plant.cst", 1, "Valve, V1", "Install", 10010111, "None", "None", "None",
+                         "in", "USD", "None", 1, 12.5F, "SizeTable1", "")
+        Assert.That(Costs.NumberOfCostItems, [Is].EqualTo(1))
+        Assert.That(Costs.CostItem(1).BuildCostItemData(), [Does].Contain(",in,USD,"))
+        Assert.That(Costs.TableIsUsed("SizeTable1"), [Is].True)
+        Assert.That(Costs.TableIsUsed("OtherTable"), [Is].False)
+    End Sub
 
 End Class
