@@ -163,6 +163,71 @@ Public Class DatabaseTests
         FileNew()
     End Sub
 
+    ' Database Manager > Delete Section on a section of whole text (unit preferences) that the
+    ' next section's heading follows at once: the rewritten library holds that heading once.
+    <Test>
+    Public Sub DatabaseManagerDeleteSectionKeepsNextHeadingOnce()
+        StartBehindLicenceCheck()
+        Dim Target As String = Path.Combine(mFolder, "sections.dat")
+        File.WriteAllLines(Target, {"SECTIONS LIBRARY", "", "[UNIT PREFERENCES]", "1,feet", "[Area Change List]", "Number= 1",
+                                    "Sudden,06110144,8,0,0,0,0,0,0,None,0,0,None"})
+        Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_Database_DatabaseManager.PerformClick(),
+            Function(F)
+                If Not TypeOf F Is DBManager_Form Then Return False
+                With CType(F, DBManager_Form)
+                    .TAB_Databases.SelectedTabPage = .TAB_EditDatabase
+                    PickFile(Sub() .BTN_SelectTargetDB.PerformClick(), Target)
+                    .CMB_TargetSection.SelectedIndex = .CMB_TargetSection.RENVEVIAList.ToList().FindIndex(Function(Item) Item.Name = "Unit Preferences")
+                    AnswerNested(Sub() .BTN_DeleteSection.PerformClick())
+                    .BTN_Close.PerformClick()
+                End With
+                Return True
+            End Function, DialogResult.Yes)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(File.ReadAllLines(Target), [Is].EqualTo({"SECTIONS LIBRARY", "", "[Area Change List]", "Number= 1",
+                                                            "Sudden,06110144,8,0,0,0,0,0,0,None,0,0,None"}))
+        FileNew()
+    End Sub
+
+    ' Import Material for an annular conduit: a row whose inner pipe OD is not smaller than its
+    ' outer pipe ID is left out (the user answers Yes to go on reading); the good row is kept with
+    ' its gap as diameter.
+    <Test>
+    Public Sub ImportMaterialLeavesOutAnnulusWithInnerODNotSmaller()
+        StartBehindLicenceCheck()
+        Dim Source As String = Path.Combine(mFolder, "annulus.csv")
+        File.WriteAllLines(Source, {"Annulus Import,1 inch,A,4,3", "Annulus Import,2 inch,B,3,4"})
+        Dim Import As New DBImport_Material_Form
+        Try
+            Import.Show()
+            Import.CMB_Geometry.SelectedIndex = Import.CMB_Geometry.RENVEVIAListGetIndex(PipeGeomEnum.pipeGeomAnnulus)
+            Change_ComboBox_ListIndex(Import.CMB_DiameterUnits, "inches")
+            Import.TXT_Roughness.Text = "0.0018"
+            Dim Log As DialogLog = RunWithDialogs(Sub() Import.BTN_Import.PerformClick(),
+                Function(D)
+                    If D.GetType().Name <> "DialogForm" Then Return False
+                    AnswerFileDialog(D, Source)
+                    Return True
+                End Function, DialogResult.Yes)
+            Assert.That(Log.Failure, [Is].Null)
+            Dim Sizes As New List(Of String)
+            For M As Integer = 1 To ComponentData.NumberOfPipeMaterials
+                With ComponentData.PipeMaterialList(M)
+                    If .Name <> "Annulus Import" Then Continue For
+                    For S As Integer = 1 To .NumSizes
+                        For T As Integer = 1 To .PipeSize(S).NumTypes
+                            Sizes.Add(.PipeSize(S).Name & " " & .PipeSize(S).PipeType(T).Name & " " & CStr(.PipeSize(S).PipeType(T).ID))
+                        Next
+                    Next
+                End With
+            Next
+            Assert.That(Sizes, [Is].EqualTo({"1 inch A 1"}), String.Join(";", Log.Messages))
+        Finally
+            Import.Close()
+            FORMMDI.tb_Database_Reinitialize.PerformClick()
+        End Try
+    End Sub
+
     ' I2: a branch with an imposed flow and its temperature, added to the local user library (Database > Add Junction
     ' to Library), is offered again after Database > Reinitialize Libraries in another branch's
     ' window, where picking it gives that branch the same flow.
@@ -273,6 +338,55 @@ Public Class DatabaseTests
         Assert.That(Log.Messages, [Is].Empty)
         Assert.That(Headers, Has.Member("Pipe Material Libraries").And.Member("Custom Insulations"))
         FileNew()
+    End Sub
+
+    ' A junction deleted from the selected library when that library's junction section does not
+    ' hold the name (Database Manager, DelCstmCompData) leaves the section's count and rows as
+    ' they were, so every row is still read.
+    <Test>
+    Public Sub JunctionDeletedFromLibraryWithoutItKeepsTheOthers()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = File.ReadAllText(UserData_FileName)
+        Dim Index As Integer = GetDBIndex(GetDBName(UserData_FileName))
+        Assert.That(Index, [Is].GreaterThan(0))
+        Try
+            File.WriteAllLines(UserData_FileName, {File.ReadAllLines(UserData_FileName)(0), "", "[Area Change List]", "Number= 2",
+                                                   "Sudden,06110144,8,0,0,0,0,0,0,None,0,0,None", "Conical,06110144,8,0,0,1,30,0,0,None,0,0,None"})
+            Dim ErrorCode As Integer
+            DelCstmCompData(Index, "Gradual", 5, ErrorCode, False)
+            Assert.That(ErrorCode, [Is].EqualTo(0))
+            Dim Lines As String() = File.ReadAllLines(UserData_FileName)
+            Assert.That(Lines, Has.Member("Number= 2").And.No.Member("Number= 1"))
+            Assert.That(Lines, Has.Member("Sudden,06110144,8,0,0,0,0,0,0,None,0,0,None").And.Member("Conical,06110144,8,0,0,1,30,0,0,None,0,0,None"))
+        Finally
+            File.WriteAllText(UserData_FileName, UserLibrary)
+        End Try
+    End Sub
+
+    ' An insulation added from Database > Insulations (DBManage_Insulation_Form, source 2) to a
+    ' user library file that has no description line, as the program itself creates it, keeps the
+    ' file's other sections.
+    <Test>
+    Public Sub InsulationAddedKeepsTheUserLibrarysOtherData()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = File.ReadAllText(UserData_FileName)
+        Dim Index As Integer = GetDBIndex(GetDBName(UserData_FileName))
+        Assert.That(Index, [Is].GreaterThan(0))
+        Dim Count As Integer = NumCustomInsulations
+        Try
+            File.WriteAllLines(UserData_FileName, {"[Area Change List]", "Number= 1", "Sudden,06110144,8,0,0,0,0,0,0,None,0,0,None", ""})
+            Dim Added As New Insulation
+            Added.Name = "Test Insulation"
+            Added.DBSourceNum = Index
+            AddCustomInsulation(Added)
+            Dim Lines As String() = File.ReadAllLines(UserData_FileName)
+            Assert.That(Lines, Has.Member("[Area Change List]").And.Member("Sudden,06110144,8,0,0,0,0,0,0,None,0,0,None"))
+            Assert.That(Lines.Any(Function(L) L.StartsWith("Test Insulation,")), [Is].True)
+        Finally
+            File.WriteAllText(UserData_FileName, UserLibrary)
+            NumCustomInsulations = Count
+            ReDim Preserve CustomInsulationObj(Count)
+        End Try
     End Sub
 
 End Class
