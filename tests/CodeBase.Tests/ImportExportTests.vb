@@ -153,6 +153,70 @@ Public Class ImportExportTests
                     [Is].EqualTo(1000).Within(0.01), PipeRows(0))
     End Sub
 
+    ' L1: a junction line with no trailing comment keeps its default name; its demand (the last
+    ' field) does not become the name.
+    <Test>
+    Public Sub EpanetImportDoesNotNameAJunctionFromItsDemand()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "demand.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand", " 2  10  150", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  100  0  Open  ;", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Assert.That(MaxJctIndex, [Is].EqualTo(2))
+        Dim Names As String() = Enumerable.Range(1, MaxJctIndex).Select(Function(J) JctObj(J).Name).ToArray()
+        Assert.That(Names, Has.None.EqualTo("50"), String.Join(", ", Names))
+    End Sub
+
+    ' L2: File > Export EPANET writes an assigned-flow junction as a junction with that flow as its
+    ' demand, not as a reservoir whose head is the flow.
+    <Test>
+    Public Sub EpanetExportWritesAssignedFlowAsAJunction()
+        StartProgram()
+        NewModel()
+        ' Junction 2 only feeds its one pipe and has a demand, so it comes in as an assigned flow.
+        Dim Inp As String = Path.Combine(mFolder, "inflow.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  5  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  2  1  1000  12  100  0  Open  ;", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  100  100", " 2  0  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Assert.That(Enumerable.Range(1, MaxJctIndex).Count(Function(J) JctObj(J).JctType = JunctionTypeEnum.FLOW_KNOWN), [Is].EqualTo(1))
+
+        Dim Out As String = Path.Combine(mFolder, "flow.inp")
+        Dim Messages As List(Of String) = RunTransferEpa("MNU_File_ExportEPA", Out, Function(F) F.BTN_Export)
+        Assert.That(Messages, Has.Some.Contains("The export was successful."))
+        Dim Lines As String() = File.ReadAllLines(Out)
+        Dim Ids = Function(Section As String) Lines.SkipWhile(Function(L) L.Trim() <> Section).Skip(1).TakeWhile(Function(L) Not L.Trim().StartsWith("[")) _
+            .Where(Function(L) L.Trim().Length > 0 AndAlso Not L.Trim().StartsWith(";")) _
+            .Select(Function(L) L.Split({" "c, vbTab(0)}, StringSplitOptions.RemoveEmptyEntries)(0)).ToList()
+        Assert.That(Ids("[RESERVOIRS]"), Has.No.Member("2"), String.Join(vbLf, Lines))
+        Assert.That(Ids("[JUNCTIONS]"), Has.Member("2"), String.Join(vbLf, Lines))
+    End Sub
+
+    ' Pipe layout import of a network input file (EPANetFile): a valve whose ID is 100000 or
+    ' more is read like any other valve and placed between its two nodes.
+    <Test>
+    Public Sub EpanetFileReadKeepsAValveWithALargeId()
+        StartProgram()
+        Dim Inp As String = Path.Combine(mFolder, "bigvalve.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand", " 2  10  0  ;", " 3  10  0  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  100  0  Open  ;", "",
+            "[VALVES]", ";ID  Node1  Node2  Diameter  Type  Setting  MinorLoss", " 100001  2  3  12  TCV  5  0  ;", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", " 3  200  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+
+        Dim Epa As New EPANetFile(Inp)
+        Assert.That(Epa.EPAInfo.GetValves.Length - 1, [Is].EqualTo(1))
+        Assert.That(Epa.EPAInfo.GetCommonJcts.Skip(1).Count(Function(C) C.Type = EPANetFile.EPA_JunctionTypes.Valve), [Is].EqualTo(1))
+    End Sub
+
     ' L8/L11 error path: "Export Now" (tb_File_ExportExcelNow) on a model without results reports
     ' that the scenario's output file is missing and leaves the chosen workbook as it was. (The
     ' export of solved values is not tested: a run needs the native REFPROP.DLL, absent here.)
