@@ -139,4 +139,33 @@ Public Class JunctionWindowTests
         Next
     End Sub
 
+    ' Issue 66: Transfer in the valve's open-percent window with the equal-percentage profile
+    ' chosen gives the valve that profile (no branch took it, so the window's default was stored).
+    <Test>
+    Public Sub OpenPercentTransferKeepsEqualPercentage()
+        ModelWithJunction(JunctionTypeEnum.CONTROL_VALVE, "60")
+        Dim Cancel As Boolean
+        Dim Profile As Integer = -99
+        FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(2)
+        Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+            Function(F As Form)
+                If TypeOf F Is CreateCvVsTime_Form Then
+                    Dim C = CType(F, CreateCvVsTime_Form)
+                    C.OPT_Type_EqualPercentage.Checked = True
+                    C.BTN_Transfer.PerformClick()
+                    Return True
+                End If
+                If Not TypeOf F Is ControlValve_Form Then Return False
+                Dim V = CType(F, ControlValve_Form)
+                Dim Menu As ContextMenuStrip = V.mEditGrid
+                Dim Clicked = GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                AnswerNested(Sub() Clicked.Invoke(Menu, {New ToolStripItemClickedEventArgs(V.mCvVsOpenPct)}))
+                Profile = V.FormJctObj.JControlValve.OpenPctProfile
+                F.DialogResult = DialogResult.Cancel
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Profile, [Is].EqualTo(CInt(OpenPctProfileEnum.OpenPctProfileOptionEqualPercentage)))
+    End Sub
+
 End Class
