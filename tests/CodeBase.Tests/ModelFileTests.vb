@@ -154,4 +154,62 @@ Public Class ModelFileTests
         Assert.That(DesignNotebookObj.NotebookApprovals(1), [Is].EqualTo(Tuple.Create("2026-12-17", "JS", "Tee North")))
     End Sub
 
+    ' Issue 66: a dead end's cost library goes into the model file that File > Save As writes,
+    ' and File > Open brings it back.
+    <Test>
+    Public Sub DeadEndCostLibraryRoundTrip()
+        BuildThreeJunctionModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.DEAD_END, 14, 500, 300), [Is].EqualTo(""))
+        Assert.That(Api.AFTAPIAddPipe(23, 12, 14), [Is].EqualTo(""))
+        AutoConnectAll(False)
+        JctObj(JctIndexFromTag(14)).JDeadEnd.JctCostDBDesc = "Plant Costs"
+        Dim FilePath As String = Path.Combine(mFolder, "dead end.aro")
+        Assert.That(SaveAs(FilePath).Failure, [Is].Null)
+
+        RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
+                                              Function(F As Form)
+                                                  If F.GetType().Name <> "DialogForm" Then Return False
+                                                  AnswerFileDialog(F, FilePath)
+                                                  Return True
+                                              End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(JctObj(JctIndexFromTag(14)).JDeadEnd.JctCostDBDesc, [Is].EqualTo("Plant Costs"))
+    End Sub
+
+    ' Issue 66: with an unsaved change to a model made before Workspace Layers, opening a recent
+    ' file and answering Yes to saving, Yes to the layers assistant (closed unused) and No to
+    ' "still save?" stops the open, so the change is kept.
+    <Test>
+    Public Sub DecliningTheSaveBeforeAnOpenKeepsTheModel()
+        BuildThreeJunctionModel()
+        Dim Other As String = Path.Combine(mFolder, "other.aro")
+        Dim FilePath As String = Path.Combine(mFolder, "old model.aro")
+        Assert.That(SaveAs(Other).Failure, [Is].Null)
+        Assert.That(SaveAs(FilePath).Failure, [Is].Null)
+        Assert.That(FORMMDI.tb_File_Previous2.Text, Does.Contain("other.aro"))
+        JctObj(JctIndexFromTag(12)).Name = "Tee South"
+        ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedDoNotEraseOutput
+        Workspace_Layers_Module.IsOldModel = True
+        Workspace_Layers_Module.LayersImported = False
+
+        Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_File_Previous2.PerformClick(),
+                                              Function(F As Form)
+                                                  If F.GetType().Name = "WorkspaceLayers_Import_Form" Then
+                                                      F.DialogResult = DialogResult.Cancel
+                                                      F.Close()
+                                                      Return True
+                                                  End If
+                                                  If F.GetType().Name <> "MessageBoxForm" OrElse Not MessageText(F).Contains("still like to save") Then Return False
+                                                  F.DialogResult = DialogResult.No
+                                                  F.Close()
+                                                  Return True
+                                              End Function, DialogResult.Yes)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(ProjectPathName, [Is].EqualTo(FilePath))
+        Assert.That(JctObj(JctIndexFromTag(12)).Name, [Is].EqualTo("Tee South"))
+    End Sub
+
 End Class
