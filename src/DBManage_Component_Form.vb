@@ -118,7 +118,7 @@ Partial Class DBManage_Component_Form
 		
 		With TVW_JunctionTypes
 			
-			Key = CStr(.SelectedNode.Tag)
+			Key = .SelectedNode.Name
 			' Must exit if it is a standard treeview node.
 			If Key.Substring(0, 1) = "X" Then
 				Exit Sub
@@ -190,7 +190,7 @@ Partial Class DBManage_Component_Form
 
         With TVW_JunctionTypes
 
-            Key = CStr(.SelectedNode.Tag)
+            Key = .SelectedNode.Name
             ' Must exit if it is not a custom node.
             If Key.Substring(0, 1) = "X" Then
                 Exit Sub
@@ -396,7 +396,7 @@ Partial Class DBManage_Component_Form
 		If eventArgs.Modifiers = System.Windows.Forms.Keys.Control And eventArgs.KeyCode = System.Windows.Forms.Keys.K Then
 			'Zoom Test Braces
 		ElseIf KeyCode = System.Windows.Forms.Keys.F1 Then 
-			KeyCode = 0
+			eventArgs.SuppressKeyPress = True
         End If
 	End Sub
 	
