@@ -65,8 +65,6 @@ Partial Module ComponentData
         Dim PipeMatName As String
         Dim PipeSizeName As String
         Dim PipeScratch As DynamicArray
-        Dim IsErrMSTNoMat As Integer
-        Dim InconsistMSTName As String
         Dim ObjListCount As Integer
         Dim CompCount As Integer
         Dim ComponentChangeLine() As String
@@ -757,66 +755,18 @@ Partial Module ComponentData
         xlSheet = Nothing
         xlBook = Nothing
         XLApp = Nothing
+        ' The queued pipes are checked in the scenario they were changed in, before it is saved.
+        If PipeCount > 0 Then UpdateQueuedPipes(PipeScratch, PipeCount, ObjListCount, ErrorCount, ErrorChangeLine)
         'reset the scenario in case the scenario was changed in this subroutine
         If CurrentScenarioIndex <> BaseScenarioIndex Then
             ' The starting scenario is reloaded so the user ends where the import began. The last
             ' changed scenario is saved first so its edits are kept.
-            If PipeCount > 0 Then UpdateQueuedPipes(PipeScratch, PipeCount, ObjListCount, ErrorCount, ErrorChangeLine)
             ScenarioMgr.UpdateCurrentScenario(True, True, False) 'Save changes in the current scenario before switching
             CurrentScenarioIndex = BaseScenarioIndex 'restore the original scenario
             ScenarioName = ScenarioMgr.Scenario(CurrentScenarioIndex).FullPath
             ScenarioMgr.CurrentPathName = ScenarioName
             ScenarioMgr.LoadNewScenario(ScenarioName, False, False, False)
         End If
-
-        If PipeCount > 0 Then
-            ' we have added one or more pipes to the scratch
-
-            FORMMDI.displayStatus("Updating the Pipes That Have Changes.")
-            ObjListCount = 0
-            For Row = 1 To PipeCount
-                ' get the pipe index for the row object
-                ObjIndex = PipeScratch(Row)
-                ' Only positive indices are checked.
-                If ObjIndex > 0 Then
-                    ' valid pipe index found
-                    PipeObj(ObjIndex).ChkPipeMSTConsistency(0, 0,
-                                    IsErrMSTNoMat, InconsistMSTName)
-                    ' A zero IsErrMSTNoMat means material, size and type agree, so the pipe's
-                    ' dependent fields are updated. Otherwise the pipe is only reported.
-                    If IsErrMSTNoMat = 0 Then
-                        ' update the ability and ID fields of the pipe
-                        ' if the current MST read from the Excel data block is consistent
-                        PipeObj(ObjIndex).UpdatePipeOnMSTAndIDChange(False)
-                    Else
-                        ' otherwise if update for changed MST and/or IDs fails
-                        ' its likely that the material, size and type are not consistent
-                        ' publish a diagnostic error message for the user
-                        ObjListCount = ObjListCount + 1
-                        ' The header is written once, after a blank line if row errors were
-                        ' already logged. The blank and header lines are counted in ErrorCount, so
-                        ' the total shown in the log includes them. Two row errors plus one
-                        ' failing pipe give ErrorCount = 2 + 1 + 1 + 1 = 5.
-                        If ObjListCount = 1 Then
-                            If ErrorCount > 0 Then
-                                ErrorCount = ErrorCount + 1
-                                ReDim Preserve ErrorChangeLine(ErrorCount)
-                                ErrorChangeLine(ErrorCount) = ""
-                            End If
-                            ErrorCount = ErrorCount + 1
-                            ReDim Preserve ErrorChangeLine(ErrorCount)
-                            ErrorChangeLine(ErrorCount) = "The following pipes had errors setting the Material, Size and Type"
-                        End If
-                        ErrorCount = ErrorCount + 1
-                        ReDim Preserve ErrorChangeLine(ErrorCount)
-                        ErrorChangeLine(ErrorCount) = InconsistMSTName & "'. Open the Pipe Properties Window and correct the settings."
-                    End If
-                End If
-            Next Row
-        End If
-
-        ' done with pipe scratch
-        PipeScratch = Nothing
 
         FORMMDI.displayStatus("Done with Excel Changes.")
         Dim InfoForm As New General_Info_Form
@@ -888,6 +838,10 @@ Partial Module ComponentData
                     PipeObj(ObjIndex).UpdatePipeOnMSTAndIDChange(False)
                 Else
                     ObjListCount = ObjListCount + 1
+                    ' The header is written once, after a blank line if row errors were already
+                    ' logged. The blank and header lines are counted in ErrorCount, so the total
+                    ' shown in the log includes them. Two row errors plus one failing pipe give
+                    ' ErrorCount = 2 + 1 + 1 + 1 = 5.
                     If ObjListCount = 1 Then
                         If ErrorCount > 0 Then
                             ErrorCount = ErrorCount + 1
