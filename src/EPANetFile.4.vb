@@ -615,7 +615,7 @@ Again:
 
     End Sub
 
-    Private Function IsSpecialNumberTaken(ByVal number As Integer, ByVal valves() As EPA_Valve, ByVal pumps() As EPA_Pump) As Boolean
+    Friend Shared Function IsSpecialNumberTaken(ByVal number As Integer, ByVal valves() As EPA_Valve, ByVal pumps() As EPA_Pump) As Boolean
         Dim i As Integer
         For i = 1 To valves.Length - 1
             If valves(i).Number = number Then Return True

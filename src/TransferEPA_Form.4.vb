@@ -487,7 +487,7 @@ Partial Friend Class TransferEPA_Form
 
         For i = 1 To valves.Length - 1                              'We search second for Valves below the available junction number and change those numbers
             If valves(i).Number < avj Then
-                Do While IsSpecialNumberTaken(avj, valves, pumps)
+                Do While EPANetFile.IsSpecialNumberTaken(avj, valves, pumps)
                     avj += 1
                 Loop
                 ' Dictionary.Add throws ArgumentException if this old number is already a key.
@@ -502,7 +502,7 @@ Partial Friend Class TransferEPA_Form
         ' valves.
         For i = 1 To pumps.Length - 1                               'Third we check for pumps below the available junction number and change those numbers
             If pumps(i).Number < avj Then
-                Do While IsSpecialNumberTaken(avj, valves, pumps)
+                Do While EPANetFile.IsSpecialNumberTaken(avj, valves, pumps)
                     avj += 1
                 Loop
                 corrections.Add(pumps(i).Number, avj)
@@ -512,17 +512,6 @@ Partial Friend Class TransferEPA_Form
         Next
 
     End Sub
-
-    Private Function IsSpecialNumberTaken(number As Integer, valves() As EPA_Valve, pumps() As EPA_Pump) As Boolean
-        Dim i As Integer
-        For i = 1 To valves.Length - 1
-            If valves(i).Number = number Then Return True
-        Next
-        For i = 1 To pumps.Length - 1
-            If pumps(i).Number = number Then Return True
-        Next
-        Return False
-    End Function
 
     Public Sub ShowMsg(txt As String)
         ' Each message is appended to Errortext on its own line.
