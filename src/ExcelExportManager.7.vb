@@ -257,6 +257,7 @@ Partial Friend Class ExcelExportManager
             While Line <> ""
                 OutList.Add(Line)
                 Idx = Idx + 1
+                If Idx >= GlobalDeclarations.FORMOutput.LST_GeneralOutput.Items.Count Then Exit While
                 Line = GlobalDeclarations.FORMOutput.LST_GeneralOutput.Items(Idx)
             End While
         End If
