@@ -264,6 +264,8 @@ Partial Friend Class ExcelExportManager
                                 'Retrieve the text
                                 StringValue = Common_Mod.GetSpecialOutputText(ValueArray(RowCount))
 
+                            ElseIf ValueArraySize <> -2 And ValueArraySize <> -1 Then
+                                StringValue = ""
                             End If
                         End If
 
@@ -327,9 +329,9 @@ Partial Friend Class ExcelExportManager
                             End Select
 
                             TextCommentCell = TextCommentCell & " " & GetParameterHeaderNoUnits(.SourceObjectType, ParamIndexList.Item(ParamCount))
-                            ' The time shown is RowCount times TimeStep. With TimeStep = 0.5,
-                            ' RowCount = 4 and units of s, the text ends "(4) (2 s)".
-                            TextCommentCell = TextCommentCell & " (" & RowCount & ")" & " (" & (RowCount * ComponentData.TransientControl.TimeStep) & " " & ComponentData.TransientControl.TimeStepUnits & ")"
+                            ' The time shown is (RowCount - 1) times TimeStep. With TimeStep = 0.5,
+                            ' RowCount = 5 and units of s, the text ends "(4) (2 s)".
+                            TextCommentCell = TextCommentCell & " (" & I & ")" & " (" & (I * ComponentData.TransientControl.TimeStep) & " " & ComponentData.TransientControl.TimeStepUnits & ")"
 
                             ProcessComments(ExcelWorksheet, ExportItemRow, RangeStartRow + HeaderRows + UnitRows + I + J, RangeStartCol + HeaderCols + UnitCols + ParamCount, TextCommentCell, ParamUnitsStringList.Item(ParamCount))
 
@@ -558,6 +560,8 @@ Partial Friend Class ExcelExportManager
                                 'Retrieve the text
                                 StringValue = Common_Mod.GetSpecialOutputText(ValueArray(CInt(RowCount)))
 
+                            ElseIf nrSegments <> -2 And nrSegments <> -1 Then
+                                StringValue = ""
                             End If
                         End If
 
