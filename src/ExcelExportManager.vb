@@ -113,11 +113,12 @@ Partial Friend Class ExcelExportManager
     Select Case BatchExportMode
       Case 0
       Case 1
-        ' This counts existing sheet names that contain FixedName anywhere, not only exact
+        ' This counts existing sheet names that contain FixedName anywhere (or, for a name longer
+        ' than 28 characters, its first Length - 3 characters), not only exact
         ' matches, so the suffix number is that count plus one.
         Dim MatchCount As Integer = 0
         For Each ContentsItem As Tuple(Of String, String) In TableOfContentsList
-          If ContentsItem.Item2.ToString().Contains(FixedName) Then MatchCount += 1
+          If ContentsItem.Item2.ToString().Contains(If(FixedName.Length > 28, FixedName.Substring(0, FixedName.Length - 3), FixedName)) Then MatchCount += 1
         Next
         Dim NewContentsItem As Tuple(Of String, String)
         If MatchCount = 0 Then
@@ -309,7 +310,7 @@ Partial Friend Class ExcelExportManager
         Next
         ' The user's file location is saved here and restored in FinalizeBatchRun.
         BatchFileLocation = FileLocationType
-        FileLocationType = 1
+        If AllOnSameSheet Then FileLocationType = 1
         If Not AllOnSameSheet Then
           Common_Mod.ShowMessage("For this option, you need to change your Excel Export Manager to export all items to the same sheet.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
           SetupOK = False
