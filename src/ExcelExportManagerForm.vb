@@ -239,7 +239,7 @@ Partial Friend Class ExcelExportManager_Form
                     Dim StartCellNotA1 As String = GRD_ExportObjs.TextMatrix(Row, ExcelExportManager_Form.grdExportObjsColEnum.grdExportObjsColExcelStartCell)
                     Dim EndCellNotA1 As String = GRD_ExportObjs.TextMatrix(Row, ExcelExportManager_Form.grdExportObjsColEnum.grdExportObjsColexcelEndCell)
 
-                    If ExcelExportManager.CellIsValid(StartCellNotA1) And ExcelExportManager.CellIsValid(EndCellNotA1) Then
+                    If ExcelExportManager.CellIsValid(StartCellNotA1) AndAlso ExcelExportManager.CellIsValid(EndCellNotA1) AndAlso CellsUsedList.ContainsKey(GRD_ExportObjs.TextMatrix(Row, ExcelExportManager_Form.grdExportObjsColEnum.grdExportObjsColExcelSheet)) Then
 
                         ConvertExcelCellReferenceToRC(StartCellNotA1, StartRow, StartCol, NotNeeded)
                         ConvertExcelCellReferenceToRC(EndCellNotA1, EndRow, EndCol, NotNeeded)
@@ -406,7 +406,7 @@ Partial Friend Class ExcelExportManager_Form
 
             If FRM_AboveSplitter.Height < ABOVESPLITTERMINHEIGHT Then
                 FRM_AboveSplitter.Height = ABOVESPLITTERMINHEIGHT
-                FRM_SpreadSheetControl.Height = FRM_AboveSplitter.Height - FRM_AboveSplitter.Height
+                FRM_SpreadSheetControl.Height = Math.Max(SPREADSHEETCONTROLMINHEIGHT, Me.ClientSize.Height - FRM_BottomButtons.Height - FRM_AboveSplitter.Height)
             ElseIf FRM_SpreadSheetControl.Height < SPREADSHEETCONTROLMINHEIGHT Then
                 FRM_AboveSplitter.Height -= SPREADSHEETCONTROLMINHEIGHT
                 FRM_SpreadSheetControl.Height = SPREADSHEETCONTROLMINHEIGHT
