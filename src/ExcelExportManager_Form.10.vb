@@ -641,7 +641,7 @@ Partial Friend Class ExcelExportManager_Form
                 If CommonControls.GetGridCellDataInteger(GRD_ExportObjs, rowIndex, 2) <> 4 Then
                     If CommonControls.GetGridCellDataInteger(GRD_ExportObjs, rowIndex, 3) = ComponentData.objtypesEnum.objtypeSizingPipeDesignReq Then
                         Dim newUnitsKey As Integer = 1
-                        GRD_ExportObjs.TextMatrix(rowIndex, 6) = GetSizingUnitString(objType, paramID, objType)
+                        GRD_ExportObjs.TextMatrix(rowIndex, 6) = GetSizingUnitString(objType, paramID, CommonControls.GetGridCellDataInteger(GRD_ExportObjs, rowIndex, 4))
                         CommonControls.SetGridCellDataInteger(GRD_ExportObjs, newUnitsKey, rowIndex, 6)
                     Else
                         Dim selectedObjectKey As Integer = CommonControls.GetGridCellDataInteger(GRD_ExportObjs, rowIndex, 4)
