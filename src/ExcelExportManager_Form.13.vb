@@ -49,6 +49,9 @@ Partial Friend Class ExcelExportManager_Form
             For NumCols = 2 To 13
                 .TextMatrix(NewRow, NumCols) = .TextMatrix(DupRow, NumCols)
                 .Cell(CellPropertySettings.flexcpData, NewRow, NumCols, NewRow, NumCols) = .Cell(CellPropertySettings.flexcpData, DupRow, NumCols, DupRow, NumCols)
+                If NumCols >= 10 And NumCols <= 12 Then
+                    .Cell(CellPropertySettings.flexcpChecked, NewRow, NumCols, NewRow, NumCols) = .Cell(CellPropertySettings.flexcpChecked, DupRow, NumCols, DupRow, NumCols)
+                End If
             Next NumCols
 
             ' For export type key 5, the copy has columns 10 and 11 forced off and column 12
@@ -316,7 +319,9 @@ Partial Friend Class ExcelExportManager_Form
         If FileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             LocalWorkbookPathName = FileDialog.FileName
             ExcelExportMgr.WorkBookPathName = FileDialog.FileName
+            FileDialog.Dispose()
         Else
+            FileDialog.Dispose()
             Exit Sub
         End If
 
