@@ -297,7 +297,7 @@ Partial Class ExcelExportManager_Form
         Next
 
         Dim StartingRowFromExcelNotation As Integer
-        StartingRowFromExcelNotation = CommonNumbers.CInteger(StartingExcelNotation.Substring(CurrentRowCounter + 1), False)
+        StartingRowFromExcelNotation = CommonNumbers.CInteger(StartingExcelNotation.Substring(CurrentRowCounter), False)
 
         Dim CurrentColumnLetter As String
         CurrentColumnLetter = StartingExcelNotation.Substring(0, CurrentRowCounter) 'this is like "B" or "AG"
@@ -335,7 +335,7 @@ Partial Class ExcelExportManager_Form
                     End If
                 Case ReturnExcelNotation.Length = 2
                     If ReturnExcelNotation = "ZZ" Then
-                        Return "AAA"
+                        ReturnExcelNotation = "AAA"
                     Else
                         Dim FirstLetter As Char = ReturnExcelNotation.Chars(0)
                         Dim SecondLetter As Char = ReturnExcelNotation.Chars(1)
@@ -352,9 +352,9 @@ Partial Class ExcelExportManager_Form
                         ShowMessage("Excel does not allow columns past ""XFD"".", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                         ReturnExcelNotation = "XFD"
                     Else
-                        Dim FirstLetter As Char = CurrentColumnLetter.Chars(0) 'NOTE: based on syntax above, we are pulling from current value, not your return value.
-                        Dim SecondLetter As Char = CurrentColumnLetter.Chars(1)
-                        Dim ThirdLetter As Char = CurrentColumnLetter.Chars(2)
+                        Dim FirstLetter As Char = ReturnExcelNotation.Chars(0) 'NOTE: based on syntax above, we are pulling from your return value, not the current value.
+                        Dim SecondLetter As Char = ReturnExcelNotation.Chars(1)
+                        Dim ThirdLetter As Char = ReturnExcelNotation.Chars(2)
                         If SecondLetter = "Z" And ThirdLetter = "Z" Then
                             ReturnExcelNotation = GetNextLetter(FirstLetter) + "AA"
                         ElseIf ThirdLetter = "Z" Then
@@ -447,6 +447,7 @@ Partial Class ExcelExportManager_Form
                         For Each item As AFTListItem In CMB_ExistingInstance.Items
                             If (item.Name = ExcelExportMgr.WorkBookPathName) Then
                                 LBL_WorkbookPath.Text = "No Workbook Selected"
+                                Exit For
                             Else
                                 LBL_WorkbookPath.Text = CommonFiles.TrimFileName(System.IO.Path.GetFileName(LocalWorkbookPathName), 58)
                             End If
