@@ -170,7 +170,7 @@ Partial Friend Class ExcelExportManager_Form
                     GoalType = GSCManager.GoalObj(ObjectIndex).ObjectType
                     Dim goalID As Integer = GSCManager.GoalObj(ObjectIndex).GoalID
                     Dim ParamType As Integer = GSCManager.GoalObj(ObjectIndex).ParameterType
-                    Dim CandidateGSCGoalText As String
+                    Dim CandidateGSCGoalText As String = Nothing
                     GSCUnitsString = GSCManager.GoalObj(ObjectIndex).GoalValueUnits
                     Select Case GoalType
                         Case Is = -2 'group max/min
