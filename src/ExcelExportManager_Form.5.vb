@@ -27,9 +27,8 @@ Partial Friend Class ExcelExportManager_Form
     'AxialPoints = 11
 
     ''' <summary>
-    ''' Only the seven component lists are cleared here. The general, sizing-table and
-    ''' cost-report lists keep what they already hold and are appended to, so each call adds
-    ''' their entries again.
+    ''' Every list filled here is cleared first, so each call rebuilds them from the current
+    ''' parameters.
     ''' </summary>
     Private Sub BuildParameterLists()
         '******************************
@@ -47,6 +46,11 @@ Partial Friend Class ExcelExportManager_Form
         HEXSumParameterList.Clear()
         TankSumParameterList.Clear()
         AxialPointsParameterList.Clear()
+        GeneralParameterList.Clear()
+        SizingTableParameterList.Clear()
+        CostReportPipesParameterList.Clear()
+        CostReportJctsParameterList.Clear()
+        CostReportParameterList.Clear()
 
         'Load in the current parameters from the arrays into the local lists.
         LoadParametersIntoLocalList(ComponentData.PipeOutputParams, PipeParameterList)
@@ -62,8 +66,7 @@ Partial Friend Class ExcelExportManager_Form
         ' of fifteen entries instead.
         LoadParametersIntoLocalList(Nothing, GeneralParameterList, ParameterSetToUse.GeneralParameters)
 
-        ' Without automated sizing the sizing-table list is not touched, so it stays empty
-        ' unless an earlier call filled it.
+        ' Without automated sizing the sizing-table list is not filled, so it stays empty.
         If GlobalDeclarations.IsAutomatedSizingUsedAny() Then
             LoadParametersIntoLocalList(ComponentData.PipeOptOutputParams, SizingTableParameterList)
         End If
@@ -164,7 +167,7 @@ Partial Friend Class ExcelExportManager_Form
                     Next ListVal
 
                     'No match found in the loop of the existing list, so add it based on user file data.
-                    If Not MatchFound And Not (MatchFound.ToString.Substring(MatchFound.ToString.Length - 1) = "*") Then
+                    If Not MatchFound And Not ListOfGraphItems.Contains(ItemToClone.GraphListName & "*") Then
                         ' The "*" marks a graph known only from the export item list, not from
                         ' the project's graph sets.
                         ListOfGraphItems.Add(ItemToClone.GraphListName & "*")
@@ -291,9 +294,8 @@ Partial Friend Class ExcelExportManager_Form
     ''' <summary>
     ''' An ObjectTag of -1000 selects every constraint set in the library, with indices 1 to
     ''' NumConstraintSets. Any other tag selects only the constraints on that one object. The
-    ''' parameter ID is always a constraint set index. Only the pipe list is cleared first. The
-    ''' junction, pump and control-valve lists keep earlier entries. Other object types fall
-    ''' through and return Nothing.
+    ''' parameter ID is always a constraint set index. The list for the requested type is
+    ''' cleared first. Other object types fall through and return Nothing.
     ''' </summary>
     Friend Function GetSizingDesignReqsParams(ByVal ObjectType As ComponentData.objtypesEnum, ByVal ObjectTag As Integer) As List(Of ExcelExportParameterInformation)
         '******************************
@@ -325,6 +327,7 @@ Partial Friend Class ExcelExportManager_Form
                 Return SizingPipeDesignRequirementsParameterList
 
             Case ComponentData.objtypesEnum.objtypeSizingJctDesignReq
+                SizingJctDesignRequirementsParameterList.Clear()
                 'Get the constraint set index associated with this constraint on this junction
                 If ObjectTag <> -1000 Then
                     Dim JctIndex = JctIndexFromTag(ObjectTag)
@@ -342,6 +345,7 @@ Partial Friend Class ExcelExportManager_Form
                 Return SizingJctDesignRequirementsParameterList
 
             Case ComponentData.objtypesEnum.objtypeSizingPumpDesignReq
+                SizingPumpDesignRequirementsParameterList.Clear()
                 'Get the constraint set index associated with this constraint on this pump
                 If ObjectTag <> -1000 Then
                     ' Pumps are junctions, so the tag goes through JctIndexFromTag and
@@ -363,6 +367,7 @@ Partial Friend Class ExcelExportManager_Form
 
 
             Case ComponentData.objtypesEnum.objtypeSizingControlValveDesignReq
+                SizingControlValveDesignRequirementsParameterList.Clear()
                 'Get the constraint set index associated with this constraint on this control valve
                 If ObjectTag <> -1000 Then
                     ' Control valves are also junctions and are read the same way, with
@@ -395,7 +400,7 @@ Partial Friend Class ExcelExportManager_Form
                 Return PipeConstraints.ConstraintSet(ConstraintIndex).ConstraintUnits(1)
 
             ' For junction, pump and control-valve types, units come back only when
-            ' ConstraintIndex is an ID in SizingJctDesignRequirementsParameterList. Otherwise
+            ' ConstraintIndex is an ID in that type's design-requirement list. Otherwise
             ' the function ends and returns Nothing.
             Case ComponentData.objtypesEnum.objtypeSizingJctDesignReq
                 For Each ParamInfo As ExcelExportParameterInformation In SizingJctDesignRequirementsParameterList
@@ -405,14 +410,14 @@ Partial Friend Class ExcelExportManager_Form
                 Next
 
             Case ComponentData.objtypesEnum.objtypeSizingPumpDesignReq
-                For Each ParamInfo As ExcelExportParameterInformation In SizingJctDesignRequirementsParameterList
+                For Each ParamInfo As ExcelExportParameterInformation In SizingPumpDesignRequirementsParameterList
                     If ParamInfo.ParameterID = ConstraintIndex Then
                         Return PumpConstraints.ConstraintSet(ConstraintIndex).ConstraintUnits(1)
                     End If
                 Next
 
             Case ComponentData.objtypesEnum.objtypeSizingControlValveDesignReq
-                For Each ParamInfo As ExcelExportParameterInformation In SizingJctDesignRequirementsParameterList
+                For Each ParamInfo As ExcelExportParameterInformation In SizingControlValveDesignRequirementsParameterList
                     If ParamInfo.ParameterID = ConstraintIndex Then
                         Return CVConstraints.ConstraintSet(ConstraintIndex).ConstraintUnits(1)
                     End If
