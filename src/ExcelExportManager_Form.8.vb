@@ -255,7 +255,7 @@ Partial Friend Class ExcelExportManager_Form
             Case ExcelExportManager.ExportTypeEnum.grdExportTypeSingleValue
                 Dim ObjectInteger As Integer = 0
                 Select Case SourceObjectType
-                    Case objtypesEnum.objtypePipe, objtypesEnum.objtypePipeInternal, objtypesEnum.objtypeSizingSizingTable, objtypesEnum.objtypeSizingPipeDesignReq, objtypesEnum.objtypeSlurryOutput, objtypesEnum.objtypePipeHTOutput, objtypesEnum.objtypePipeTransientMaxMin
+                    Case objtypesEnum.objtypePipe, objtypesEnum.objtypePipeInternal, objtypesEnum.objtypeSizingSizingTable, objtypesEnum.objtypeSizingPipeDesignReq, objtypesEnum.objtypeSlurryOutput, objtypesEnum.objtypePipeHTOutput, objtypesEnum.objtypePipeTransientMaxMin, objtypesEnum.objtypePipeTransient, objtypesEnum.objtypeSlurryTransient
                         ' RowData of the clicked row indexes PipeObj. The stored key is the pipe's
                         ' Number, not that index.
                         ObjectInteger = PipeObj(QuickGrid.RowData(QuickGrid.MouseDownRow)).Number
@@ -292,7 +292,7 @@ Partial Friend Class ExcelExportManager_Form
                 'OBJECT NAME
                 Dim ObjectInteger As Integer = 0
                 Select Case SourceObjectType
-                    Case objtypesEnum.objtypePipe, objtypesEnum.objtypePipeInternal, objtypesEnum.objtypeSlurryTransient, objtypesEnum.objtypePipeHTOutput, objtypesEnum.objtypePipeTransient, objtypesEnum.objtypePipeTransientMaxMin, objtypesEnum.objtypeSizingSizingTable, objtypesEnum.objtypeSizingPipeDesignReq
+                    Case objtypesEnum.objtypePipe, objtypesEnum.objtypePipeInternal, objtypesEnum.objtypeSlurryTransient, objtypesEnum.objtypePipeHTOutput, objtypesEnum.objtypePipeTransient, objtypesEnum.objtypePipeTransientMaxMin, objtypesEnum.objtypeSizingSizingTable, objtypesEnum.objtypeSizingPipeDesignReq, objtypesEnum.objtypeSlurryOutput
                         ObjectInteger = PipeObj(QuickGrid.RowData(QuickGrid.MouseDownRow)).Number
                     Case objtypesEnum.objtypeGSCVariable, objtypesEnum.objtypeGSCGoal
                         ObjectInteger = ConvertObjectGSCGoalID(SourceObjectType, QuickGrid.RowData(QuickGrid.MouseDownRow))
