@@ -163,7 +163,7 @@ Partial Friend Class ExcelExportManager_Form
                             ' With no later start column, the range runs to the last grid column.
                             ' For example, if an entry starts at 5 and the next at 8, clicks on
                             ' columns 5 to 7 map to this entry.
-                            If NextColInFirst = 0 Then NextColInFirst = Integer.MaxValue
+                            If NextColInFirst <= 0 Then NextColInFirst = Integer.MaxValue
                             If QuickGrid.MouseDownCol >= DispArray.TransMaxMinGridCol And _
                                QuickGrid.MouseDownCol < NextColInFirst Then ColumnNumber = DispArray.GridColumn
                         End If
