@@ -411,31 +411,31 @@ ReadError:
             ' keeps only the path. For example, "1=C:\a.txt" gives "C:\a.txt". The next line is
             ' read only after a match, so a skipped number is tolerated, but an entry out of order
             ' is ignored.
-            If NextLine.Substring(0, 1) = "1" Then
+            If NextLine.StartsWith("1") Then
                 NextLine = NextLine.Substring(2)
                 LastFile(1) = NextLine
-                NextLine = LineInput(FileNum)
+                NextLine = If(EOF(FileNum), "", LineInput(FileNum))
                 NextLine = NextLine.Trim
             End If
 
-            If NextLine.Substring(0, 1) = "2" Then
+            If NextLine.StartsWith("2") Then
                 NextLine = NextLine.Substring(2)
                 LastFile(2) = NextLine
-                NextLine = LineInput(FileNum)
+                NextLine = If(EOF(FileNum), "", LineInput(FileNum))
                 NextLine = NextLine.Trim
             End If
 
-            If NextLine.Substring(0, 1) = "3" Then
+            If NextLine.StartsWith("3") Then
                 NextLine = NextLine.Substring(2)
                 LastFile(3) = NextLine
-                NextLine = LineInput(FileNum)
+                NextLine = If(EOF(FileNum), "", LineInput(FileNum))
                 NextLine = NextLine.Trim
             End If
 
-            If NextLine.Substring(0, 1) = "4" Then
+            If NextLine.StartsWith("4") Then
                 NextLine = NextLine.Substring(2)
                 LastFile(4) = NextLine
-                NextLine = LineInput(FileNum)
+                NextLine = If(EOF(FileNum), "", LineInput(FileNum))
                 NextLine = NextLine.Trim
             End If
         End If
