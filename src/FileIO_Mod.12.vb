@@ -205,9 +205,10 @@ NewOpen:
         ' Resetting first gives every setting not present in the section its default value.
         Call ResetVRSettings(LocalOutputUDT)
         LocalActionCode = 0
+        ErrLocation = ""
         BuildVRControlData(-1, LocalOutputUDT, "", ErrLocation)
 
-        If ((Not String.IsNullOrEmpty(ErrLocation)) And LocalActionCode) Then
+        If Not String.IsNullOrEmpty(ErrLocation) Then
         Else
             FileClose(LocalFileRef)
             ' exits successfully
