@@ -104,9 +104,9 @@ Partial Module FileIO_Mod
 
         LabelString = "ClosedJctColor"
         GetInputLine(LabelString, InputID, InputString, ErrLocation)
-        ' Unlike the other entries, a missing ClosedJctColor ends the read even when AllRequired
-        ' is zero, so every preference after it keeps its current value.
-        If InputID = 0 Then Exit Sub
+        ' Like the other entries, a missing ClosedJctColor ends the read only when AllRequired
+        ' is nonzero.
+        If (InputID = 0) And AllRequired Then Exit Sub
 
         If InputID > 0 Then WorkspacePref.ClosedJctColor = System.Drawing.ColorTranslator.FromOle(CInteger(InputString, False))
 
@@ -453,11 +453,11 @@ Partial Module FileIO_Mod
             Dim ErrorString As String
             Dim Result As Integer
             Result = WritePrivateProfileString("Guide Settings", "DirectionBubbleBackColor", ColorTranslator.ToOle(GuideSettings.DirectionBubbleBackColor), INI_FileName)
-            Result = WritePrivateProfileString("Guide Settings", "DirectionBubbleTextColor", ColorTranslator.ToOle(GuideSettings.DirectionBubbleTextColor), INI_FileName)
-            Result = WritePrivateProfileString("Guide Settings", "DirectionBubbleArrowColor", ColorTranslator.ToOle(GuideSettings.DirectionBubbleArrowColor), INI_FileName)
-            Result = WritePrivateProfileString("Guide Settings", "GuideFirstLevelTileBackColor", ColorTranslator.ToOle(GuideSettings.GuideFirstLevelTileBackColor), INI_FileName)
-            Result = WritePrivateProfileString("Guide Settings", "GuideSecondLevelTileBackColor", ColorTranslator.ToOle(GuideSettings.GuideSecondLevelTileBackColor), INI_FileName)
-            Result = WritePrivateProfileString("Guide Settings", "GuideThridLevelTileBackColor", ColorTranslator.ToOle(GuideSettings.GuideThridLevelTileBackColor), INI_FileName)
+            If WritePrivateProfileString("Guide Settings", "DirectionBubbleTextColor", ColorTranslator.ToOle(GuideSettings.DirectionBubbleTextColor), INI_FileName) = 0 Then Result = 0
+            If WritePrivateProfileString("Guide Settings", "DirectionBubbleArrowColor", ColorTranslator.ToOle(GuideSettings.DirectionBubbleArrowColor), INI_FileName) = 0 Then Result = 0
+            If WritePrivateProfileString("Guide Settings", "GuideFirstLevelTileBackColor", ColorTranslator.ToOle(GuideSettings.GuideFirstLevelTileBackColor), INI_FileName) = 0 Then Result = 0
+            If WritePrivateProfileString("Guide Settings", "GuideSecondLevelTileBackColor", ColorTranslator.ToOle(GuideSettings.GuideSecondLevelTileBackColor), INI_FileName) = 0 Then Result = 0
+            If WritePrivateProfileString("Guide Settings", "GuideThridLevelTileBackColor", ColorTranslator.ToOle(GuideSettings.GuideThridLevelTileBackColor), INI_FileName) = 0 Then Result = 0
             If Result = 0 Then
                 ErrorString = "Updating Guide colors in INI file failed - this is typically caused by a write protected file."
                 Call ShowMessage(ErrorString, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
