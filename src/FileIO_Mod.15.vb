@@ -56,7 +56,7 @@ Partial Module FileIO_Mod
     ''' <summary>
     ''' This rewrites [Annotation Defaults] so that it holds only an AnnotDef entry. Lines before
     ''' the header are copied, the old section lines are dropped, and the rest is copied. The
-    ''' temporary copy then replaces INI_FileName. There is no Try here, so an error goes to the
+    ''' temporary copy then replaces INI_FileName. There is no Catch here, so an error goes to the
     ''' caller.
     ''' </summary>
     Public Sub Write_INI_AnnotDefault(ByRef DataString As String)
@@ -69,6 +69,7 @@ Partial Module FileIO_Mod
 
         TempFile = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
 
+        Try
         Inf = New StreamWriter(TempFile, False, System.Text.Encoding.Default)
         inf2 = New StreamReader(INI_FileName, System.Text.Encoding.Default)
         'Modify the [Annotation Defaults] area of file
@@ -81,9 +82,8 @@ Partial Module FileIO_Mod
             Inf.WriteLine(InTextLine)
         Loop
 
-        ' End of stream here means the header was not found, or was the last line. A blank line
-        ' and a new header are then added at the end.
-        If inf2.EndOfStream Then
+        ' If the header was not found, a blank line and a new header are added at the end.
+        If InTextLine <> "[Annotation Defaults]" Then
             Inf.WriteLine()
             Inf.WriteLine("[Annotation Defaults]")
         End If
@@ -98,7 +98,7 @@ Partial Module FileIO_Mod
             InTextLine = inf2.ReadLine
         Loop
         'The last line is a [ so write it out
-        If Not inf2.EndOfStream Then
+        If (Not String.IsNullOrEmpty(InTextLine)) AndAlso InTextLine.Substring(0, 1) = "[" Then
             ' The header that ended the skip loop is written as read, untrimmed. Only the lines
             ' after it are trimmed.
             Inf.WriteLine(InTextLine)
@@ -120,6 +120,11 @@ Partial Module FileIO_Mod
         Kill(TempFile)
         ' The backup is taken only after the new contents have been copied over INI_FileName.
         BackupFile(FilePathObj.pathtypeEnum.pathtypeINIFile)
+        Finally
+            If Inf IsNot Nothing Then Inf.Close()
+            If inf2 IsNot Nothing Then inf2.Close()
+            If FileExists(TempFile) Then Kill(TempFile)
+        End Try
     End Sub
 
     Public Sub Write_INI_AddLoss()
@@ -129,7 +134,7 @@ Partial Module FileIO_Mod
 
     ''' <summary>
     ''' This rewrites [Language Preferences] with the output language and user language file. It
-    ''' uses the same copy, replace and back-up sequence as the other section writers, with no Try.
+    ''' uses the same copy, replace and back-up sequence as the other section writers, with no Catch.
     ''' </summary>
     Public Sub Write_INI_Language()
         'Language Preferences
@@ -139,6 +144,7 @@ Partial Module FileIO_Mod
 
         TempFile = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
 
+        Try
         Inf = New StreamWriter(TempFile, False, System.Text.Encoding.Default)
         inf2 = New StreamReader(INI_FileName, System.Text.Encoding.Default)
         'Modify the [Language Preferences] area of file
@@ -148,7 +154,7 @@ Partial Module FileIO_Mod
             InTextLine = InTextLine.Trim
             Inf.WriteLine(InTextLine)
         Loop
-        If inf2.EndOfStream Then
+        If InTextLine <> "[Language Preferences]" Then
             Inf.WriteLine()
             Inf.WriteLine("[Language Preferences]")
         End If
@@ -163,7 +169,7 @@ Partial Module FileIO_Mod
             InTextLine = inf2.ReadLine
         Loop
         'The last line is a [ so write it out
-        If Not inf2.EndOfStream Then
+        If (Not String.IsNullOrEmpty(InTextLine)) AndAlso InTextLine.Substring(0, 1) = "[" Then
             Inf.WriteLine(InTextLine)
             'Copy the rest of the file
             InTextLine = ""
@@ -179,6 +185,11 @@ Partial Module FileIO_Mod
         FileCopy(TempFile, INI_FileName)
         Kill(TempFile)
         BackupFile(FilePathObj.pathtypeEnum.pathtypeINIFile)
+        Finally
+            If Inf IsNot Nothing Then Inf.Close()
+            If inf2 IsNot Nothing Then inf2.Close()
+            If FileExists(TempFile) Then Kill(TempFile)
+        End Try
     End Sub
 
     ''' <summary>
@@ -203,7 +214,7 @@ Partial Module FileIO_Mod
                 InTextLine = InTextLine.Trim
                 Inf.WriteLine(InTextLine)
             Loop
-            If inf2.EndOfStream Then
+            If InTextLine <> "[Display Text Pipe Defaults]" Then
                 Inf.WriteLine()
                 Inf.WriteLine("[Display Text Pipe Defaults]")
             End If
@@ -216,7 +227,7 @@ Partial Module FileIO_Mod
                 InTextLine = inf2.ReadLine
             Loop
             'The last line is a [ so write it out
-            If Not inf2.EndOfStream Then
+            If (Not String.IsNullOrEmpty(InTextLine)) AndAlso InTextLine.Substring(0, 1) = "[" Then
                 Inf.WriteLine(InTextLine)
                 'Copy the rest of the file
                 InTextLine = ""
@@ -236,13 +247,14 @@ Partial Module FileIO_Mod
 
         Catch ex As Exception
             Dim inf3 As StreamWriter
-            ' inf2 is Nothing when the failure came before the reader opened. In that case
-            ' INI_FileName is opened for writing with append off, so it is created empty, or
-            ' emptied if it exists.
+            ' inf2 is Nothing when the failure came before the reader opened. In that case, if
+            ' INI_FileName does not exist, it is created empty.
             If inf2 Is Nothing Then
                 'Recreate the control file
-                inf3 = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
-                inf3.Close()
+                If Not FileExists(INI_FileName) Then
+                    inf3 = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
+                    inf3.Close()
+                End If
             Else
                 inf2.Close()        'Close files
             End If
@@ -280,7 +292,7 @@ Partial Module FileIO_Mod
                 InTextLine = InTextLine.Trim
                 Inf.WriteLine(InTextLine)
             Loop
-            If inf2.EndOfStream Then
+            If InTextLine <> "[Display Text Junction Defaults]" Then
                 Inf.WriteLine()
                 Inf.WriteLine("[Display Text Junction Defaults]")
             End If
@@ -293,7 +305,7 @@ Partial Module FileIO_Mod
                 InTextLine = inf2.ReadLine
             Loop
             'The last line is a [ so write it out
-            If Not inf2.EndOfStream Then
+            If (Not String.IsNullOrEmpty(InTextLine)) AndAlso InTextLine.Substring(0, 1) = "[" Then
                 Inf.WriteLine(InTextLine)
                 'Copy the rest of the file
                 InTextLine = ""
@@ -315,8 +327,10 @@ Partial Module FileIO_Mod
             Dim inf3 As StreamWriter
             If inf2 Is Nothing Then
                 'Recreate the control file
-                inf3 = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
-                inf3.Close()
+                If Not FileExists(INI_FileName) Then
+                    inf3 = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
+                    inf3.Close()
+                End If
             Else
                 inf2.Close()        'Close files
             End If
@@ -408,7 +422,7 @@ Partial Module FileIO_Mod
                 InTextLine = InTextLine.Trim
                 Inf.WriteLine(InTextLine)
             Loop
-            If inf2.EndOfStream Then
+            If InTextLine <> "[General Preferences]" Then
                 Inf.WriteLine()
                 Inf.WriteLine("[General Preferences]")
             End If
@@ -474,7 +488,7 @@ Partial Module FileIO_Mod
                     InTextLine = inf2.ReadLine
                 Loop
                 'The last line is a [ so write it out
-                If Not inf2.EndOfStream Then
+                If (Not String.IsNullOrEmpty(InTextLine)) AndAlso InTextLine.Substring(0, 1) = "[" Then
                     Inf.WriteLine(InTextLine)
                     'Copy the rest of the file
                     InTextLine = ""
@@ -498,8 +512,10 @@ Partial Module FileIO_Mod
             Dim inf3 As StreamWriter
             If inf2 Is Nothing Then
                 'Recreate the control file
-                inf3 = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
-                inf3.Close()
+                If Not FileExists(INI_FileName) Then
+                    inf3 = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
+                    inf3.Close()
+                End If
             Else
                 inf2.Close()        'Close files
             End If
@@ -533,7 +549,7 @@ Partial Module FileIO_Mod
                 InTextLine = InTextLine.Trim
                 Inf.WriteLine(InTextLine)
             Loop
-            If inf2.EndOfStream Then
+            If InTextLine <> "[Guide Settings]" Then
                 Inf.WriteLine()
                 Inf.WriteLine("[Guide Settings]")
             End If
@@ -558,7 +574,7 @@ Partial Module FileIO_Mod
                     InTextLine = inf2.ReadLine
                 Loop
                 'The last line is a [ so write it out
-                If Not inf2.EndOfStream Then
+                If (Not String.IsNullOrEmpty(InTextLine)) AndAlso InTextLine.Substring(0, 1) = "[" Then
                     Inf.WriteLine(InTextLine)
                     'Copy the rest of the file
                     InTextLine = ""
@@ -582,8 +598,10 @@ Partial Module FileIO_Mod
             Dim inf3 As StreamWriter
             If inf2 Is Nothing Then
                 'Recreate the control file
-                inf3 = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
-                inf3.Close()
+                If Not FileExists(INI_FileName) Then
+                    inf3 = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
+                    inf3.Close()
+                End If
             Else
                 inf2.Close()        'Close files
             End If
@@ -602,7 +620,7 @@ Partial Module FileIO_Mod
 
     ''' <summary>
     ''' This rewrites [Last Files] with up to four recent files and the working directory. It has no
-    ''' Try, so errors go to the caller.
+    ''' Catch, so errors go to the caller.
     ''' </summary>
     Public Sub Write_INI_Lastfiles()
         'Write the data file list
@@ -612,6 +630,7 @@ Partial Module FileIO_Mod
 
         TempFile = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
 
+        Try
         Inf = New StreamWriter(TempFile, False, System.Text.Encoding.Default)
         inf2 = New StreamReader(INI_FileName, System.Text.Encoding.Default)
         'Modify the [Last Files] area of file
@@ -621,7 +640,7 @@ Partial Module FileIO_Mod
             InTextLine = InTextLine.Trim
             Inf.WriteLine(InTextLine)
         Loop
-        If inf2.EndOfStream Then
+        If InTextLine <> "[Last Files]" Then
             Inf.WriteLine()
             Inf.WriteLine("[Last Files]")
         End If
@@ -643,7 +662,7 @@ Partial Module FileIO_Mod
             InTextLine = inf2.ReadLine
         Loop
         'The last line is a [ so write it out
-        If Not inf2.EndOfStream Then
+        If (Not String.IsNullOrEmpty(InTextLine)) AndAlso InTextLine.Substring(0, 1) = "[" Then
             Inf.WriteLine(InTextLine)
             'Copy the rest of the file
             InTextLine = ""
@@ -659,6 +678,11 @@ Partial Module FileIO_Mod
         FileCopy(TempFile, INI_FileName)
         Kill(TempFile)
         BackupFile(FilePathObj.pathtypeEnum.pathtypeINIFile)
+        Finally
+            If Inf IsNot Nothing Then Inf.Close()
+            If inf2 IsNot Nothing Then inf2.Close()
+            If FileExists(TempFile) Then Kill(TempFile)
+        End Try
 
     End Sub
 
