@@ -46,9 +46,9 @@ Partial Module FileIO_Mod
                 TmpFile.WriteLine(TEMPS)
             Loop
 
-            ' Reaching end of file during the search appends a blank line and a fresh header. A
+            ' Reaching end of file without finding the header appends a blank line and a fresh header. A
             ' file without the section therefore gets it added at the end.
-            If INIFile.EndOfStream Then
+            If INIFile.EndOfStream AndAlso TEMPS <> "[Recent Fluids]" Then
                 TmpFile.WriteLine()
                 TmpFile.WriteLine("[Recent Fluids]")
             End If
@@ -91,7 +91,7 @@ Partial Module FileIO_Mod
             Loop
             ' The header that ended the skip is written back, then the rest of the file is copied.
             ' If the old section ran to end of file, nothing more is copied.
-            If Not INIFile.EndOfStream Then
+            If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
                 TmpFile.WriteLine(TEMPS)
                 TEMPS = ""
                 Do Until INIFile.EndOfStream
@@ -115,12 +115,12 @@ Partial Module FileIO_Mod
         Catch ex As Exception
             Dim NewINIFile As StreamWriter
             ' A reader that is still Nothing means the INI file could not be opened, so an empty
-            ' INI file is created for the next write to find. Otherwise the open reader is closed
-            ' so the file is not left locked.
-            If INIFile Is Nothing Then
+            ' INI file is created, if none exists, for the next write to find. Otherwise the open
+            ' reader is closed so the file is not left locked.
+            If INIFile Is Nothing AndAlso Not FileExists(INI_FileName) Then
                 NewINIFile = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                 NewINIFile.Close()
-            Else
+            ElseIf INIFile IsNot Nothing Then
                 INIFile.Close()
             End If
             ' Err.Number and Err.Description are filled from the caught exception.
@@ -130,7 +130,7 @@ Partial Module FileIO_Mod
                 WriteDebugLineToFile("INI File path: " & INI_FileName)
             End If
             ShowMessage(ErMsg)
-            TmpFile.Close()
+            If TmpFile IsNot Nothing Then TmpFile.Close()
             Err.Clear()
 
             If FileExists(TmpFileName) Then Kill(TmpFileName)
@@ -153,6 +153,7 @@ Partial Module FileIO_Mod
 
         TmpFileName = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -167,7 +168,7 @@ Partial Module FileIO_Mod
             TEMPS = INIFile.ReadLine().Trim()
             TmpFile.WriteLine(TEMPS)
         Loop
-        If INIFile.EndOfStream Then
+        If INIFile.EndOfStream AndAlso ToUpperAFT(TEMPS) <> TmpStr Then
             TmpFile.WriteLine()
             TmpFile.WriteLine(TmpStr)
         End If
@@ -179,7 +180,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -190,8 +191,10 @@ Partial Module FileIO_Mod
 
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -212,6 +215,7 @@ Partial Module FileIO_Mod
 
         TmpFileName = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -224,7 +228,7 @@ Partial Module FileIO_Mod
             TEMPS = INIFile.ReadLine().Trim()
             TmpFile.WriteLine(TEMPS)
         Loop
-        If INIFile.EndOfStream Then
+        If INIFile.EndOfStream AndAlso ToUpperAFT(TEMPS) <> TmpStr Then
             TmpFile.WriteLine()
             TmpFile.WriteLine(TmpStr)
         End If
@@ -236,7 +240,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -247,8 +251,10 @@ Partial Module FileIO_Mod
 
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -312,6 +318,7 @@ Partial Module FileIO_Mod
 
         TmpFileName = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -324,7 +331,7 @@ Partial Module FileIO_Mod
             TEMPS = INIFile.ReadLine().Trim()
             TmpFile.WriteLine(TEMPS)
         Loop
-        If INIFile.EndOfStream Then
+        If INIFile.EndOfStream AndAlso ToUpperAFT(TEMPS) <> TmpStr Then
             TmpFile.WriteLine()
             TmpFile.WriteLine(TmpStr)
         End If
@@ -336,7 +343,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -347,8 +354,10 @@ Partial Module FileIO_Mod
 
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -368,6 +377,7 @@ Partial Module FileIO_Mod
 
         TmpFileName = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -380,7 +390,7 @@ Partial Module FileIO_Mod
             TEMPS = INIFile.ReadLine().Trim()
             TmpFile.WriteLine(TEMPS)
         Loop
-        If INIFile.EndOfStream Then
+        If INIFile.EndOfStream AndAlso ToUpperAFT(TEMPS) <> TmpStr Then
             TmpFile.WriteLine()
             TmpFile.WriteLine(TmpStr)
         End If
@@ -392,7 +402,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -403,8 +413,10 @@ Partial Module FileIO_Mod
 
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -423,6 +435,7 @@ Partial Module FileIO_Mod
 
         TmpFileName = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -435,7 +448,7 @@ Partial Module FileIO_Mod
             TEMPS = INIFile.ReadLine().Trim()
             TmpFile.WriteLine(TEMPS)
         Loop
-        If INIFile.EndOfStream Then
+        If INIFile.EndOfStream AndAlso ToUpperAFT(TEMPS) <> TmpStr Then
             TmpFile.WriteLine()
             TmpFile.WriteLine(TmpStr)
         End If
@@ -447,7 +460,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -458,8 +471,10 @@ Partial Module FileIO_Mod
 
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -482,6 +497,7 @@ Partial Module FileIO_Mod
         ' of the temp path is not written here.
         TmpFileName = BuildFilePath("arotemp.fil", 3)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -493,7 +509,7 @@ Partial Module FileIO_Mod
             TEMPS = INIFile.ReadLine().Trim()
             TmpFile.WriteLine(TEMPS)
         Loop
-        If INIFile.EndOfStream Then
+        If INIFile.EndOfStream AndAlso TEMPS <> "[Local Iteration Preferences]" Then
             TmpFile.WriteLine()
             TmpFile.WriteLine("[Local Iteration Preferences]")
         End If
@@ -509,7 +525,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -519,8 +535,10 @@ Partial Module FileIO_Mod
         End If
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -539,6 +557,7 @@ Partial Module FileIO_Mod
 
         TmpFileName = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -551,7 +570,7 @@ Partial Module FileIO_Mod
             TEMPS = INIFile.ReadLine().Trim()
             TmpFile.WriteLine(TEMPS)
         Loop
-        If INIFile.EndOfStream Then
+        If INIFile.EndOfStream AndAlso ToUpperAFT(TEMPS) <> TmpStr Then
             TmpFile.WriteLine()
             TmpFile.WriteLine(TmpStr)
         End If
@@ -563,7 +582,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -574,8 +593,10 @@ Partial Module FileIO_Mod
 
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -596,6 +617,7 @@ Partial Module FileIO_Mod
 
         TmpFileName = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -610,7 +632,7 @@ Partial Module FileIO_Mod
         Loop
         ' A header missing from the file is appended without the blank line the other writers put
         ' before it.
-        If INIFile.EndOfStream Then TmpFile.WriteLine(TmpStr)
+        If INIFile.EndOfStream AndAlso ToUpperAFT(TEMPS) <> ToUpperAFT(TmpStr) Then TmpFile.WriteLine(TmpStr)
         SaveVisualPref(TmpFile)
         TmpFile.WriteLine()
 
@@ -618,7 +640,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -629,8 +651,10 @@ Partial Module FileIO_Mod
 
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -650,6 +674,7 @@ Partial Module FileIO_Mod
 
         TmpFileName = GetTempFileName(FilePathObj.pathtypeEnum.pathtypeINIFile)
         TmpFile = New StreamWriter(TmpFileName, False, System.Text.Encoding.Default)
+        Try
 
         'Re-Write the ini file - this technique copies the original file up to the proper
         'section, rewrites this section with current values, and then copies the rest of the file.
@@ -662,7 +687,7 @@ Partial Module FileIO_Mod
             TEMPS = INIFile.ReadLine().Trim()
             TmpFile.WriteLine(TEMPS)
         Loop
-        If INIFile.EndOfStream Then
+        If INIFile.EndOfStream AndAlso ToUpperAFT(TEMPS) <> TmpStr Then
             TmpFile.WriteLine()
             TmpFile.WriteLine(TmpStr)
         End If
@@ -677,7 +702,7 @@ Partial Module FileIO_Mod
         Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
             TEMPS = INIFile.ReadLine()
         Loop
-        If Not INIFile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
             TmpFile.WriteLine(TEMPS)
             TEMPS = ""
             Do Until INIFile.EndOfStream
@@ -688,8 +713,10 @@ Partial Module FileIO_Mod
 
         'End of special rewrite code
 
-        TmpFile.Close()
-        INIFile.Close()
+        Finally
+            TmpFile.Close()
+            If INIFile IsNot Nothing Then INIFile.Close()
+        End Try
 
         FileCopy(TmpFileName, INI_FileName)
         Kill(TmpFileName)
@@ -724,7 +751,7 @@ Partial Module FileIO_Mod
                 TEMPS = INIFile.ReadLine().Trim()
                 TmpFile.WriteLine(TEMPS)
             Loop
-            If INIFile.EndOfStream Then
+            If INIFile.EndOfStream AndAlso TEMPS <> "[Tab Style Preferences]" Then
                 TmpFile.WriteLine()
                 TmpFile.WriteLine("[Tab Style Preferences]")
             End If
@@ -736,7 +763,7 @@ Partial Module FileIO_Mod
             Do Until (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Or INIFile.EndOfStream
                 TEMPS = INIFile.ReadLine()
             Loop
-            If Not INIFile.EndOfStream Then
+            If (Not String.IsNullOrEmpty(TEMPS)) AndAlso TEMPS.Substring(0, 1) = "[" Then
                 TmpFile.WriteLine(TEMPS)
                 TEMPS = ""
                 Do Until INIFile.EndOfStream
@@ -757,14 +784,16 @@ Partial Module FileIO_Mod
 
         Catch ex As Exception
             Dim NewINIFile As StreamWriter
-            ' An empty INI file is created only when the reader never opened.
-            If INIFile Is Nothing Then
+            ' An empty INI file is created only when the reader never opened and no INI file exists.
+            If INIFile Is Nothing AndAlso Not FileExists(INI_FileName) Then
                 NewINIFile = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                 NewINIFile.Close()
+            ElseIf INIFile IsNot Nothing Then
+                INIFile.Close()
             End If
             ErMsg = "Error updating initialization file general preferences. User updates not made. Error #" & ToSTR(Err.Number) & ": " & Err.Description
             ShowMessage(ErMsg)
-            TmpFile.Close()
+            If TmpFile IsNot Nothing Then TmpFile.Close()
             If FileExists(TmpFileName) Then Kill(TmpFileName)
         End Try
 
