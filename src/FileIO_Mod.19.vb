@@ -54,20 +54,20 @@ Partial Module FileIO_Mod
                     If String.IsNullOrEmpty(DatabaseLocationNotFoundStr) Then
                         ' The first failed folder starts the list and each later one goes on a
                         ' new line, so two failures give two lines.
-                        DatabaseLocationNotFoundStr = .DatabaseLocations(ConfigNum)
+                        DatabaseLocationNotFoundStr = .ConfigFileLocations(ConfigNum)
                     Else
                         DatabaseLocationNotFoundStr =
-                            DatabaseLocationNotFoundStr & vbNewLine & .DatabaseLocations(ConfigNum)
+                            DatabaseLocationNotFoundStr & vbNewLine & .ConfigFileLocations(ConfigNum)
                     End If
                     ' Remove the entry from the config list!
-                    SwapStrings(.DatabaseLocations(.NumConfigFileLocations), .DatabaseLocations(ConfigNum))
+                    SwapStrings(.ConfigFileLocations(.NumConfigFileLocations), .ConfigFileLocations(ConfigNum))
                     .NumConfigFileLocations = .NumConfigFileLocations - 1
                     ' When the last backup folder is removed, the array is erased rather than
                     ' resized to zero length.
                     If .NumConfigFileLocations = 0 Then
-                        Erase .DatabaseLocations 'eliminate dbl array
+                        Erase .ConfigFileLocations 'eliminate dbl array
                     Else
-                        ReDim Preserve .DatabaseLocations(.NumConfigFileLocations)  'Create array
+                        ReDim Preserve .ConfigFileLocations(.NumConfigFileLocations)  'Create array
                     End If
                     ' Reset so the next folder's check starts with no error.
                     Err.Clear()
@@ -224,7 +224,8 @@ Read_Err:
             NewStream.WriteLine("[Module Startup]")
         End If
 
-        ' Only these three keys are written; the section's old lines are skipped below.
+        ' Only these keys are written; the section's old lines are skipped below.
+        NewStream.WriteLine("XTSStart= " & XTSSetting)
         NewStream.WriteLine("GSCStart= " & GSCSetting)
         NewStream.WriteLine("APSStart= " & APSSetting)
         NewStream.WriteLine("ANSStart= " & ANSSetting)
@@ -239,7 +240,7 @@ Read_Err:
         Loop
 
         ' write out that heading...
-        If Not SourceStream.EndOfStream Then
+        If Not String.IsNullOrEmpty(InString) AndAlso InString.Substring(0, 1) = "[" Then
             NewStream.WriteLine(InString)
             ' Copy what's left in the infile to the new file
             InString = ""
