@@ -286,7 +286,7 @@ Partial Module FileIO_Mod
             Loop
 
             'if there is more to the input file, finish output
-            If Not StreamReader.EndOfStream Then
+            If Not String.IsNullOrEmpty(TextString) AndAlso TextString.Substring(0, 1) = "[" Then
                 TempStreamWriter.WriteLine(TextString)
                 TextString = ""
                 Do Until StreamReader.EndOfStream
@@ -307,17 +307,17 @@ Partial Module FileIO_Mod
 
         Catch ex As Exception
             Dim INIStreamWriter As StreamWriter
-            ' A null reader means the INI file was never opened. In that case an empty INI file is
-            ' written in its place; otherwise the reader is closed.
-            If StreamReader Is Nothing Then
+            ' A null reader means the INI file was never opened. In that case, if no INI file exists,
+            ' an empty one is created; otherwise the reader is closed.
+            If StreamReader Is Nothing AndAlso Not FileExists(INI_FileName) Then
                 INIStreamWriter = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                 INIStreamWriter.Close()
-            Else
+            ElseIf StreamReader IsNot Nothing Then
                 StreamReader.Close()
             End If
             TextString = "Error updating initialization page configration. User updates not made. Error #" & ToSTR(Err.Number) & ": " & Err.Description
             ShowMessage(TextString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            TempStreamWriter.Close()
+            If TempStreamWriter IsNot Nothing Then TempStreamWriter.Close()
             ' The temp file is deleted only if it still exists, since the failure may come before
             ' it was created or after it was copied and removed.
             If FileExists(TempFile) Then Kill(TempFile)
