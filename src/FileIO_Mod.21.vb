@@ -152,6 +152,7 @@ Partial Module FileIO_Mod
             Case Else
                 ' -1 marks a source type that has no transient table mapping.
                 DataCount = -1
+                Exit Sub
         End Select
 
         Dim ObjIndexTransient As Integer
