@@ -353,7 +353,7 @@ Partial Module FileIO_Mod
             UnclosedElements.Push(elementName)
             If Attributes IsNot Nothing Then
                 For Each pair In Attributes
-                    stringsub += " " + pair.Key + "=""" + pair.Value + """"
+                    stringsub += " " + pair.Key + "=""" + System.Security.SecurityElement.Escape(pair.Value) + """"
                 Next
             End If
             stringsub += ">"
@@ -372,9 +372,9 @@ Partial Module FileIO_Mod
         ''' <param name="NewLine">Optional: Use a create a new line or continue on the existing one. Defaults to True if unspecified.</param>
         Public Sub AddInnerDataToMostRecentOpenedElement(elementInnerData As String, Optional NewLine As Boolean = True)
             If NewLine Then
-                Contents.AppendLine(elementInnerData)
+                Contents.AppendLine(System.Security.SecurityElement.Escape(elementInnerData))
             Else
-                Contents.Append(elementInnerData)
+                Contents.Append(System.Security.SecurityElement.Escape(elementInnerData))
             End If
         End Sub
 
@@ -416,13 +416,10 @@ Partial Module FileIO_Mod
         ''' </summary>
         ''' <returns>The <see cref="XMLStringWriter"/> as a string.</returns>
         Public Overrides Function ToString() As String
-            ' ToString changes the writer. It closes all open elements and escapes the buffer
-            ' in place, so a second call would escape "&amp;" again into "&amp;amp;".
+            ' ToString changes the writer. It closes all open elements.
             CloseAllOpenedElements()
-            ' Every "&" in the whole buffer is replaced, including those in names and
-            ' attribute values. Text must be passed in raw: "&lt;" would come out as
-            ' "&amp;lt;".
-            SanitizeInput()
+            ' Inner data and attribute values are escaped as they are added. Text must be
+            ' passed in raw: "&lt;" would come out as "&amp;lt;".
             Return Contents.ToString
         End Function
         Function SanitizeInput()
