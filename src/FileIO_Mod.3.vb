@@ -125,6 +125,8 @@ Partial Module FileIO_Mod
             ErrLocation = "Visual Report Show Options"
             GetIntArray(TempInputStr, 1, NumDRItems, TempParamValues, Errmsg, ErrLocation, False)
             If Errmsg > 0 Then Exit Sub
+            ' Without parent info, i is the number of fields on the local line.
+            If String.IsNullOrEmpty(ParentShowDataInfo) Then i = NumDRItems
 
             ' The show flags start at index 5; fields 1 to 4 of this line are not assigned here.
             LocalVRDataUDT.ShowTitle = TempParamValues(5)
@@ -135,8 +137,8 @@ Partial Module FileIO_Mod
             LocalVRDataUDT.UseClosedSymbols = TempParamValues(10)
             LocalVRDataUDT.UseClosedStyle = TempParamValues(11)
             ' i is the value left by the merge loop, which is 18 after all 17 fields. When
-            ' ParentShowDataInfo is empty that loop never runs and i stays 0, so only fields 5
-            ' through 11 are applied and the later show flags keep their incoming values.
+            ' ParentShowDataInfo is empty it is the local line's field count, so a shorter line
+            ' leaves the later show flags at their incoming values.
             If i > 11 Then
                 LocalVRDataUDT.ShowBackgroundPicture = TempParamValues(12)
                 LocalVRDataUDT.ShowGrid = TempParamValues(13)
