@@ -89,7 +89,7 @@ ErrorExit:
 
         Dim ANewFileName As String
         Dim StreamWriter As StreamWriter
-        Dim StreamReader As StreamReader
+        Dim StreamReader As StreamReader = Nothing
         Dim WriteLine As String
         Dim ReadLine As String
         Dim FileSection As String
@@ -100,6 +100,7 @@ ErrorExit:
         ' False overwrites any existing temporary file instead of appending to it. Reader and
         ' writer both use Encoding.Default, so text round-trips in the system ANSI code page.
         StreamWriter = New StreamWriter(ANewFileName, False, System.Text.Encoding.Default)
+        Try
         StreamReader = New StreamReader(INI_FileName, System.Text.Encoding.Default)
 
         ' create the temporary file and save solution data it to the file
@@ -114,7 +115,7 @@ ErrorExit:
         Loop
 
         ' see if we were at the end of the file
-        If StreamReader.EndOfStream Then
+        If StreamReader.EndOfStream And ReadLine <> FileSection Then
             StreamWriter.WriteLine()
             StreamWriter.WriteLine(FileSection)
         End If
@@ -130,7 +131,7 @@ ErrorExit:
             ReadLine = StreamReader.ReadLine
         Loop
         ' The header that ended the skip is written back first, then the rest of the file follows.
-        If StreamReader.EndOfStream = False Then
+        If (Not String.IsNullOrEmpty(ReadLine)) AndAlso ReadLine.Substring(0, 1) = "[" Then
             ' write current line or next line to file
             StreamWriter.WriteLine(ReadLine)
             ReadLine = ""
@@ -142,8 +143,10 @@ ErrorExit:
         End If
         ' Both streams must be closed before FileCopy. Closing flushes the temporary file, and the
         ' reader still holds the INI file open.
-        StreamWriter.Close()
-        StreamReader.Close()
+        Finally
+            StreamWriter.Close()
+            If StreamReader IsNot Nothing Then StreamReader.Close()
+        End Try
         ' The rebuilt file replaces the INI only after it is complete. If writing fails earlier,
         ' the INI on disk is left as it was.
         FileCopy(ANewFileName, INI_FileName)
