@@ -207,6 +207,7 @@ Partial Module FileIO_Mod
         Dim ErrLocation As String
         Dim f As Integer
         Dim SectionRead As Integer
+        Dim FileOpened As Boolean = False
 
         Try
             ErrLocation = "Opening " & INI_FileName
@@ -214,6 +215,7 @@ Partial Module FileIO_Mod
             ' An error while opening or finding the heading is swallowed here and SectionRead
             ' stays 0.
             FileOpen(f, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+            FileOpened = True
             LoadHeadingData(f, "[Tab Style Preferences]", SectionRead, False, False)
 
         Catch ex As Exception
@@ -235,7 +237,7 @@ Partial Module FileIO_Mod
 GetDefaults:
                 ' The error message is shown only when the heading search stopped before the end
                 ' of the file.
-                If Not EOF(f) Then
+                If FileOpened AndAlso Not EOF(f) Then
                     Dim ErrMsg As String
                     ErrMsg = "Error reading " & INI_FileName & " Visual Preferences. "
                     ErrMsg = ErrMsg + AppName + " default preferences were used."
