@@ -616,8 +616,8 @@ toolboxerror:
         FORMWorkspace.ToolStrip1.Items.Add(FORMWorkspace.TooltipLabel)
 
         For t = 1 To 29
-            ' This only turns buttons on; buttons already visible are left as they are.
-            If ToolboxData(t).Position > 0 Then FORMWorkspace.IMG_Toolbox(t).Visible = True
+            ' Buttons are shown only for tools valid for the application with a positive Position; all others are hidden.
+            FORMWorkspace.IMG_Toolbox(t).Visible = IsJctTypeValidForApp(t) AndAlso ToolboxData(t).Position > 0
         Next t
 
         Dim junc As ToolStripButton = CType(FORMWorkspace.ToolStrip1.Items(23), ToolStripButton)
