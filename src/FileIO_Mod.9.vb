@@ -222,7 +222,7 @@ Partial Module FileIO_Mod
     End Sub
 
     Friend Function Read_INI_AnnotDefault() As String
-        Dim AnnotDefault As String
+        Dim AnnotDefault As String = ""
 
         Dim INIFileNo As Integer = FreeFile()
         FileOpen(INIFileNo, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
@@ -240,8 +240,8 @@ Partial Module FileIO_Mod
             ' Only the line right after the heading is checked. Its first eight characters must be
             ' the key, and the value starts at index 9, after one separator character:
             ' "AnnotDef=Labels" gives "Labels".
-            If Text.Substring(0, 8) = "AnnotDef" Then
-                Text = Text.Substring(9)
+            If Strings.Left(Text, 8) = "AnnotDef" Then
+                Text = Mid(Text, 10)
                 AnnotDefault = Text.Trim
                 FileClose(INIFileNo)
                 Return AnnotDefault
@@ -574,18 +574,19 @@ SetEnglish:
         Catch
             Dim INIFileNo As System.IO.StreamWriter
 
-            ' If the settings file could not be opened for reading, a file of that name is created
-            ' or truncated to empty. Otherwise the reader is closed so the file is not left open.
-            If sr Is Nothing Then
+            ' If the settings file could not be opened for reading because it does not exist, an
+            ' empty file of that name is created. If the reader was opened, it is closed so the
+            ' file is not left open.
+            If sr Is Nothing AndAlso Not CommonFiles.FileExists(INI_FileName) Then
                 INIFileNo = New IO.StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                 INIFileNo.Close()
-            Else
+            ElseIf sr IsNot Nothing Then
                 sr.Close()
             End If
             Dim ErrMsg As String = "Error updating initialization file general preferences. User updates not made. Error #" &
                     CommonStrings.ToSTR(Err.Number) & ": " & Err.Description
             ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.NoHelp, MessageBoxDefaultButton.Button1, Nothing, 0)
-            sw.Close()
+            If sw IsNot Nothing Then sw.Close()
             If CommonFiles.FileExists(WriteFile) Then Kill(WriteFile)
         End Try
     End Sub
