@@ -493,7 +493,7 @@ AfterInputError:
         End While
 
         'copy rest of file
-        If Not oldfile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(FileString)) AndAlso FileString.Substring(0, 1) = "[" Then
             ' The skip loop leaves the next section's heading in FileString, so it is written here
             ' before the remaining lines are copied.
             newfile.WriteLine(FileString) 'print the [SectionHeading] line
