@@ -245,7 +245,7 @@ Friend Class FindWkspcObjects_Form
 	Private Sub FindForm_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
         If EXE_Mode Then On Error Resume Next
 
-        If Not LoadFlag Then
+        If LoadFlag Then
             With TXT_Number
                 If Not String.IsNullOrEmpty(.Text) Then
                     .SelectionStart = 0
