@@ -289,7 +289,7 @@ Friend Class FittingLossCategory
 
             'add titles
             .TextMatrix(0, 0) = "Type"
-            .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, 0, 1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
+            .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, 0, 0) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
             .TextMatrix(0, 1) = "Quantity"
             .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, 0, 1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
             ' The Total K column stays in the grid for flanges but is hidden, so the column
