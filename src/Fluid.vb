@@ -1107,13 +1107,12 @@ Friend Class Fluid
 
         If curr_fluid >= 1 Then
 
-            ' With ExcludeSolidData, the solids field is still read from DataString. The values
-            ' are then reset by parsing a freshly built default block, which starts with a comma,
-            ' so that parse begins at position 2.
+            ' With ExcludeSolidData, the builder omits the solids field, so nothing is read from
+            ' DataString. The values are reset by parsing a freshly built default block, which
+            ' starts with a comma, so that parse begins at position 2.
             If ExcludeSolidData = True Then
                 'Read into Dummy String
                 DummyStr = BuildSolidInfoString()
-                ParseSolidInfoString(curr_fluid, DataString, IPos)
                 TestCrit = 2
                 ParseSolidInfoString(curr_fluid, DummyStr, TestCrit)
             Else
@@ -1226,7 +1225,6 @@ Friend Class Fluid
             If ExcludeSolidData = True Then
                 'Read into Dummy String
                 DummyStr = BuildSolidInfoString()
-                ParseSolidInfoString(curr_fluid, DataString, IPos)
                 TestCrit = 2
                 ParseSolidInfoString(curr_fluid, DummyStr, TestCrit)
             Else
@@ -1242,7 +1240,7 @@ Friend Class Fluid
     ''' <summary>
     ''' Output is the type-specific block followed, unless ExcludeNSLData is set, by the NSL block.
     ''' ParseData must receive the same ExcludeNSLData value, or the NSL fields are misread or
-    ''' skipped. Fluid types not listed here, such as 5, contribute nothing before the NSL block.
+    ''' skipped. Fluid type 5 is written in the same form as a null fluid.
     ''' </summary>
     Friend Function BuildData(Optional ByRef ExcludeSolidData As Boolean = False, Optional ByVal ExcludeNSLData As Boolean = False) As String
 
@@ -1254,7 +1252,7 @@ Friend Class Fluid
 
             ' Null fluids carry only name, type and alias. CopyMeFromFluidData copies their unit
             ' strings separately.
-            Case 0 'Null fluid
+            Case 0, 5 'Null fluid
                 SB.Append(FluidName)
                 SB.Append("," & CommonNumbers.CDecimalWrite(CommonStrings.ToSTR(FluidType)))
                 SB.Append("," & FluidNameAlias)
@@ -1380,7 +1378,7 @@ Friend Class Fluid
 
         Select Case FluidType
 
-            Case 0 'Null fluid
+            Case 0, 5 'Null fluid
                 GetStringData(DataString, IPos, SepType, FluidName, NumRet, True)
                 GetIntegerData(DataString, IPos, SepType, FluidType, NumRet)
                 GetStringData(DataString, IPos, SepType, FluidNameAlias, NumRet, True)
@@ -1402,7 +1400,6 @@ Friend Class Fluid
                     If ExcludeSolidData Then
                         'Read into Dummy String
                         DummyStr = BuildSolidInfoString()
-                        ParseSolidInfoString(TempInt, DataString, IPos)
                         Dim DumNo As Integer = 2
                         ParseSolidInfoString(TempInt, DummyStr, DumNo)
                     Else
@@ -3239,15 +3236,14 @@ Friend Class Fluid
                     mvarNumDensityCurveFitConstants = value
                     ReDim Preserve mvarDensityConstant(mvarNumDensityCurveFitConstants)
                 Case fluidPropertyTypeEnum.fluidPropertyDensityTable
-                    mvarNumDensityTableCurveFitConstants = value
                     ' Preserve can change only the last dimension, which here is the constant
-                    ' count, so the curve count stays. Values keep their column index. After a
-                    ' change, the pressure point is read from the new last column, while the old
-                    ' pressure value stays in its former column.
-                    ReDim Preserve mvarDensityTableConstant(mvarNumPressure_DensityCurves, mvarNumDensityTableCurveFitConstants)
+                    ' count, so the curve count stays. Constants keep their column index, and each
+                    ' curve's pressure point is moved to the new last column.
+                    ResizeTableKeepingPressure(mvarDensityTableConstant, mvarNumPressure_DensityCurves, mvarNumDensityTableCurveFitConstants, value)
+                    mvarNumDensityTableCurveFitConstants = value
                 Case fluidPropertyTypeEnum.fluidPropertyEnthalpy
+                    ResizeTableKeepingPressure(mvarEnthalpyConstant, mvarNumPressure_EnthalpyCurves, mvarNumEnthalpyCurveFitConstants, value)
                     mvarNumEnthalpyCurveFitConstants = value
-                    ReDim Preserve mvarEnthalpyConstant(mvarNumPressure_EnthalpyCurves, mvarNumEnthalpyCurveFitConstants)
                 Case fluidPropertyTypeEnum.fluidPropertyRigidityCoef
                     mvarNumRigidityCoefCurveFitConstants = value
                     ReDim Preserve mvarRigidityCoefConstant(mvarNumRigidityCoefCurveFitConstants)
@@ -3272,6 +3268,23 @@ Friend Class Fluid
             End Select
         End Set
     End Property
+
+    ''' <summary>
+    ''' Resizes the constant columns of a pressure-curve table, keeping each curve's pressure point
+    ''' in the last column.
+    ''' </summary>
+    Private Sub ResizeTableKeepingPressure(ByRef Table(,) As Single, ByVal NumCurves As Integer, ByVal OldConsts As Integer, ByVal NewConsts As Integer)
+        Dim Pressures(NumCurves) As Single
+        Dim i As Integer
+        For i = 0 To NumCurves
+            Pressures(i) = Table(i, OldConsts)
+        Next i
+        ReDim Preserve Table(NumCurves, NewConsts)
+        For i = 0 To NumCurves
+            If OldConsts < NewConsts Then Table(i, OldConsts) = 0
+            Table(i, NewConsts) = Pressures(i)
+        Next i
+    End Sub
 
     Friend Property PropertyUnits(PropertyType As fluidPropertyTypeEnum) As String
         Get
