@@ -126,7 +126,7 @@ Friend Class FourQuadEntryInfo
 
                 Case GlobalDeclarations.FourQuadRatedConditionType.BEP_Estimate
 
-                    transMethod = FourQuadTransformationTypeEnum.fqtSSOP
+                    transMethod = FourQuadTransformationTypeEnum.fqtBEP
 
                 Case GlobalDeclarations.FourQuadRatedConditionType.Design_Transformed_Trans_Flow
                     ' The method here depends on whether the transform flow type stored on the
