@@ -234,14 +234,6 @@ Module GISImport
             Dim FileIndex = EGISObject.Key
             Dim EGISWrapperObject = EGISObject.Value
 
-            ' Cancellation is checked here between files, and inside each file once per shape. A
-            ' shape already started is always finished.
-            If FormProgressBar.Cancelled Then
-                FormProgressBar.Close()
-                Import_Cancel()
-                Exit Sub
-            End If
-
             MaxValueBar = EGISWrapperObject.GetShapes.Count
             EGISWrapperCount += 1
 
@@ -256,6 +248,13 @@ Module GISImport
                 Case Else
                     GISPlaceJunctions(EGISWrapperObject, FormProgressBar)
             End Select
+            ' Cancellation is checked here after each file, and inside each file once per shape. A
+            ' shape already started is always finished.
+            If FormProgressBar.Cancelled Then
+                FormProgressBar.Close()
+                Import_Cancel()
+                Exit Sub
+            End If
         Next
         FormProgressBar.Close()
 
@@ -273,6 +272,7 @@ Module GISImport
             End With
             WarningInfoForm.StartPosition = FormStartPosition.CenterScreen
             WarningInfoForm.ShowDialog(FORMWorkspace)
+            WarningInfoForm.Dispose()
         End If
         If DataConversionErrorString IsNot Nothing Then
             Dim ConversionErrorForm = New General_Info_Form()
@@ -284,6 +284,7 @@ Module GISImport
             End With
             ConversionErrorForm.StartPosition = FormStartPosition.CenterScreen
             ConversionErrorForm.ShowDialog(FORMWorkspace)
+            ConversionErrorForm.Dispose()
         End If
     End Sub
 
@@ -312,11 +313,7 @@ Module GISImport
         'Add Hydraulic Elements to the System Data
         For Each ShapeObject In EGISWrapperPipes.GetShapes
 
-            If FormProgressBar.Cancelled Then
-                FormProgressBar.Close()
-                Import_Cancel()
-                Exit Sub
-            End If
+            If FormProgressBar.Cancelled Then Exit Sub
 
             'Place components from File 
             For Each Parts In ShapeObject.GetParts
@@ -488,11 +485,7 @@ Module GISImport
         'Add Hydraulic Elements to the System Data
         For Each ShapeObject In EGISWrapperJunctions.GetShapes
 
-            If FormProgressBar.Cancelled Then
-                FormProgressBar.Close()
-                Import_Cancel()
-                Exit Sub
-            End If
+            If FormProgressBar.Cancelled Then Exit Sub
 
             FORMWorkspace.DiagramWS.GridSnapDrag = GoViewSnapStyle.None
             'Place components from File 
