@@ -17,9 +17,12 @@ Friend Class GISLabelsUserControl
         Try
             Dim nFields As Integer = 0
 
-            Dim Shapes As List(Of ShapeData) = _EGISWrapper.GetShapes
-            ' Field names are read from the first shape only.
-            Dim FieldNames As List(Of String) = Shapes(0).GetFieldNames
+            Dim FieldNames As List(Of String) = New List(Of String)
+            If _EGISWrapper IsNot Nothing Then
+                Dim Shapes As List(Of ShapeData) = _EGISWrapper.GetShapes
+                ' Field names are read from the first shape only.
+                If Shapes.Count > 0 Then FieldNames = Shapes(0).GetFieldNames
+            End If
 
             nFields = FieldNames.Count
             For Each s As String In FieldNames
