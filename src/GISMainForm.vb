@@ -120,6 +120,7 @@ Partial Friend Class GISMainForm
                             End If
                             ' The key is the running FileCounter. The keys are renumbered below so
                             ' that each key equals its grid row.
+                            SelectedFile.ScalePipeLengths(1.0R, 1.0R)
                             EGISWrapperDictionary.Add(FileCounter, SelectedFile)
                         End If
                     End If
@@ -132,7 +133,7 @@ Partial Friend Class GISMainForm
         ' The grid is rebuilt only after OK. On Cancel the rows stay, but the error lists and the
         ' preview below still run.
         If BrowseForFileResult = Windows.Forms.DialogResult.OK Then
-            CellButtonArrayList.Clear()
+            ClearCellButtons()
             GISFileGrid.Rows = 1
             ' Copy the files before clearing, because the dictionary is refilled from this copy
             ' with new keys.
@@ -240,14 +241,11 @@ Partial Friend Class GISMainForm
                 Case ComponentData.objtypesEnum.objtypePipe
                     ' The tab-separated fields follow GISFileGridColumnEnum: check, file, type,
                     ' scaling. The Mapping column gets a hosted button instead of text.
-                    .AddItem(True & vbTab & SubFileName & vbTab & "Pipes" & vbTab & "1" & "/" & "1" & " " & EGISWrapperDictionary(FileCounter).SelectedUnits)
+                    .AddItem(True & vbTab & SubFileName & vbTab & "Pipes" & vbTab & EGISWrapperDictionary(FileCounter).UserGridPoints & "/" & EGISWrapperDictionary(FileCounter).UserScalePoints & " " & EGISWrapperDictionary(FileCounter).SelectedUnits)
                 Case ComponentData.objtypesEnum.objtypeJct
-                    .AddItem(True & vbTab & SubFileName & vbTab & "Branches" & vbTab & "1" & "/" & "1" & " " & EGISWrapperDictionary(FileCounter).SelectedUnits)       'By default, new junction GIS file become Branches
+                    .AddItem(True & vbTab & SubFileName & vbTab & JunctionTypeText(EGISWrapperDictionary(FileCounter)) & vbTab & EGISWrapperDictionary(FileCounter).UserGridPoints & "/" & EGISWrapperDictionary(FileCounter).UserScalePoints & " " & EGISWrapperDictionary(FileCounter).SelectedUnits)       'By default, new junction GIS file become Branches
             End Select
             AddButtonToRow(FileCounter, GISFileGridColumnEnum.GISFileGridColumnEnumMapping)
-            ' This resets the scale to 1/1 so that it matches the "1/1" text just written to the
-            ' row.
-            EGISWrapperDictionary(FileCounter).ScalePipeLengths(1.0R, 1.0R)
             .ShowCellLabels = True
         End With
     End Sub
@@ -267,6 +265,25 @@ Partial Friend Class GISMainForm
         CellButtonArrayList.Add(New GISMainForm.HostedControl(GISFileGrid, button, CellRow, CellCol))
     End Sub
     Private CellButtonArrayList As New ArrayList
+
+    Private Sub ClearCellButtons()
+        For Each hc As HostedControl In CellButtonArrayList
+            hc._ctl.Dispose()
+        Next
+        CellButtonArrayList.Clear()
+    End Sub
+
+    Private Function JunctionTypeText(ByVal Wrapper As EGISWrapper) As String
+        Select Case Wrapper.JunctionObjectType
+            Case JunctionTypeEnum.PUMP
+                Return "Compressors/Fans"
+            Case JunctionTypeEnum.TANK
+                Return "Tanks"
+            Case JunctionTypeEnum.VALVE
+                Return "Valves"
+        End Select
+        Return "Branches"
+    End Function
 
     ''' <summary>
     ''' Uses the field names of the first shape, so a file with no shapes or no fields fails here
@@ -457,6 +474,7 @@ Partial Friend Class GISMainForm
                     ' before the new points are read back into the cell.
                     ScalingForm.GisFileScalingUserControl1.PrepareDisplayData(EGISWrapperDictionary(e.Row))                    'Download all the information from the EGISWrapper to the scaling form 
                     ScalingForm.ShowDialog()
+                    ScalingForm.Dispose()
                     ' Update the GIS Main button grid with new scaling factor numbers because it likely changed
                     GISFileGrid.Cell(CellPropertySettings.flexcpText, e.Row, e.Col) = EGISWrapperDictionary(e.Row).UserGridPoints & "/" & EGISWrapperDictionary(e.Row).UserScalePoints & " " & EGISWrapperDictionary(FileCounter).SelectedUnits 'Display the scale points in the first row last column
             End Select
@@ -470,7 +488,6 @@ Partial Friend Class GISMainForm
         Dim TempEGISWrapperDictionary As New Dictionary(Of Integer, EGISWrapper)(EGISWrapperDictionary)
         Dim SharedDataList As New List(Of Integer)
         Dim X As Integer
-        EGISWrapperDictionary.Clear()
         With GISFileGrid
             ' Row numbers equal dictionary keys, so the checked row numbers are the keys to drop.
             For X = 1 To .Rows - 1
@@ -479,7 +496,9 @@ Partial Friend Class GISMainForm
                 End If
             Next
             If SharedDataList.Count > 0 Then
+                EGISWrapperDictionary.Clear()
                 FileCounter = 0                     ' Reset and reconstruct the EGISWrapper dictionary withouth the files to be removed.
+                ClearCellButtons()
                 .Rows = 1
                 For Each Pair As KeyValuePair(Of Integer, EGISWrapper) In TempEGISWrapperDictionary
                     Dim TempKey As Integer = Pair.Key
@@ -513,6 +532,7 @@ Partial Friend Class GISMainForm
                         ' This rebuilt row shows the file's current type and scaling rather than
                         ' the defaults, so choices made before the removal are kept.
                         .AddItem(1 & vbTab & SubFileName & vbTab & Row & vbTab & EGISWrapperDictionary(FileCounter).UserGridPoints & "/" & EGISWrapperDictionary(FileCounter).UserScalePoints & " " & EGISWrapperDictionary(FileCounter).SelectedUnits)
+                        AddButtonToRow(FileCounter, GISFileGridColumnEnum.GISFileGridColumnEnumMapping)
                     Else
                         If TempEGISWrapper.ShapeFileObjectType = ComponentData.objtypesEnum.objtypePipe Then        'Only one Pipe file is allowed
                             ' Removing the pipe file clears the flag, so a new pipe file can be
@@ -683,20 +703,19 @@ Partial Friend Class GISMainForm
     ''' </summary>
     Private PrivKeyOfPipesFile As Integer = 0
 
-    ' This sub searches all the GIS Wrappers for the one with the selected file name and does the Boolean toggle updating there too and updates the drawing components and screen components
+    ' This sub searches all the GIS Wrappers for the one of the edited row and does the Boolean toggle updating there too and updates the drawing components and screen components
     Private Sub GISFileGrid_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GISFileGrid.AfterEdit
         Dim GISFileName As String
         Select Case e.Col
             Case 0
-                ' Only column 0, the check box, is handled. The row's file is found by its name
-                ' without the folder.
+                ' Only column 0, the check box, is handled. The row's file is found by its key,
+                ' which equals the row number.
                 GISFileName = GISFileGrid.TextMatrix(e.Row, 1)
                 For Each KVPair As KeyValuePair(Of Integer, EGISWrapper) In EGISWrapperDictionary
                     Dim TempKey As Integer = KVPair.Key
                     Dim TempEGISWrapper As EGISWrapper = KVPair.Value
-                    ' The match ignores case and uses the first wrapper with this file name, so
-                    ' two files with the same name in different folders resolve to the first one.
-                    If IO.Path.GetFileName(TempEGISWrapper.FilePath) = GISFileName Then
+                    ' Keys equal grid rows, so the wrapper whose key is the edited row is used.
+                    If TempKey = e.Row Then
                         ' The drawing lists are updated by key first, and then the preview is
                         ' rebuilt from the whole dictionary.
                         GISImport.AddOrRemoveFileFromDrawing(TempKey) ' Add or remove the values to the comp and screen lists the other places and need to be added and removed  
