@@ -158,6 +158,7 @@ Partial Class GSCMgr_Form
         ' the end.
         tmp_save = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
+        Try
         ' push the cell thats calling change editor to the top of the structure
         FilledGoalRow = e.Row
         FilledGoalCol = e.Col
@@ -338,16 +339,19 @@ Partial Class GSCMgr_Form
                     ln = g.MeasureString(aString, CMB_GoalEditor.Font).Width
                     If CMB_GoalEditor.DropDownWidth < ln Then
                         CMB_GoalEditor.DropDownWidth = ln
-                        ' When there are more items than MaxDropDownItems, the list shows a scroll
-                        ' bar. Its width plus 5 pixels is added, for example 120 + 17 + 5 = 142.
-                        If CMB_GoalEditor.Items.Count > CMB_GoalEditor.MaxDropDownItems Then
-                            CMB_GoalEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
-                        End If
                     End If
                 Next
+                ' When there are more items than MaxDropDownItems, the list shows a scroll
+                ' bar. Its width plus 5 pixels is added, for example 120 + 17 + 5 = 142.
+                If CMB_GoalEditor.Items.Count > CMB_GoalEditor.MaxDropDownItems Then
+                    CMB_GoalEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
+                End If
+                g.Dispose()
             End If
         End If
-        Cursor.Current = tmp_save
+        Finally
+            Cursor.Current = tmp_save
+        End Try
     End Sub
 
 #End Region
