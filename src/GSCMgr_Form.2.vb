@@ -40,14 +40,16 @@ Partial Friend Class GSCMgr_Form
 			Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 			'this creates a temporary scope's info
 			OptimizationInfoTemp.CopyMeFrom(GSCData)
-			TransferGSCOptParameters()
-			'This writes the default
-			Write_INI_GSCPreferences()
-
-			' This restore must come after Write_INI_GSCPreferences, or the write would see the
-			' snapshot instead of the transferred values.
-			GSCData.CopyMeFrom(OptimizationInfoTemp)
-			Cursor.Current = Cursors.Default
+			Try
+				TransferGSCOptParameters()
+				'This writes the default
+				Write_INI_GSCPreferences()
+			Finally
+				' This restore must come after Write_INI_GSCPreferences, or the write would see the
+				' snapshot instead of the transferred values.
+				GSCData.CopyMeFrom(OptimizationInfoTemp)
+				Cursor.Current = Cursors.Default
+			End Try
 			If BTN_OK.Visible Then
 				If BTN_OK.Enabled Then BTN_OK.Focus()
 			End If
@@ -60,8 +62,8 @@ Partial Friend Class GSCMgr_Form
 	Friend Sub SetInitialInfo()
 		Try
 			TAB_Specs.SelectedTab = TAB_Variables
-			' LoadFlag stays True for the whole setup and is cleared only at the end of the Try
-			' block.
+			' LoadFlag stays True for the whole setup and is cleared at the end of the Try
+			' block or when setup fails.
 			LoadFlag = True
 
 			SetFormStyles(Me, 0)
@@ -132,7 +134,9 @@ Partial Friend Class GSCMgr_Form
 			End If
 
 			LoadFlag = False
-		Catch
+		Catch ex As Exception
+			LoadFlag = False
+			ShowMessage(ex, Me, "")
 		End Try
 	End Sub
 
@@ -178,9 +182,9 @@ Partial Friend Class GSCMgr_Form
 				LBL_VariableInfo.Visible = False
 			End If
 
-			' This runs whether or not the user confirmed the deletion, and resets the method to
+			' When fewer than two variables remain selected, the method is reset to
 			' the first list item.
-			CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(0, True)
+			If NumberOfSelectedItemsInGrid(GRD_Variables, 1) < 2 Then CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(0, True)
 
 		End With
 	End Sub
