@@ -133,9 +133,8 @@ Partial Friend Class GSCMgr_Form
                 sb.AppendLine("Goal seeking is currently being ignored. Select 'Goal Seek and Control' on the Analysis menu to use goal seeking.")
                 sb.AppendLine()
                 sb.AppendLine("Would you like goal seeking to be turned on right now?")
-                ' Close does not end this method. The prompt, SetObjectIndices and the consistency
-                ' check below still run after it.
-                Me.Close()
+                ' The form stays open here. The prompt, SetObjectIndices and the consistency
+                ' check below still run with it.
                 ButtonPushed = ShowMessage(sb.ToString(), Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Exclamation, Me, -1, Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
                 ' Only Yes turns goal seek on. No keeps the current access, and the data is still
                 ' transferred.
@@ -503,7 +502,11 @@ Partial Friend Class GSCMgr_Form
 
         Select Case e.ClickedItem.Name
             Case mVariables.Name
+                Target = 1
             Case mGoals.Name
+                Target = 2
+            Case mNumericalControl.Name
+                Target = 3
         End Select
 
         'Inc. transient hydraulic data is a page in GSC now
@@ -511,7 +514,7 @@ Partial Friend Class GSCMgr_Form
         If (Target = 2 Or Target = 0) Then LoadGSCGoals()
         If (Target = 3 Or Target = 0) Then LoadGSCOptParameters()
 
-        Cursor.Current = Cursors.Default
+        Me.Cursor = Cursors.Default
 
         With BTN_OK
             ' Focus is only moved to a visible, enabled button.
