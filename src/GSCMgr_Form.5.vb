@@ -396,7 +396,7 @@ Partial Friend Class GSCMgr_Form
                     ReDim ListArray(VariableIndex + 1)
                     For ParamIndex = 0 To VariableIndex
                         If IsValidVariableForApp(0, ParamIndex) Then
-                            ListArray(ParamIndex) = GetGSCVarText(JctType, ParamIndex)
+                            ListArray(TotalParameters) = GetGSCVarText(JctType, ParamIndex)
                             TotalParameters = TotalParameters + 1
                         End If
                     Next ParamIndex
