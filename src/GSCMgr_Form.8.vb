@@ -427,6 +427,7 @@ Partial Class GSCMgr_Form
                 Select Case e.Col
                     Case 1
                         ' Column 1 leaves the list empty.
+                        Windows.Forms.Cursor.Current = HoldCursor
                         Exit Sub
                     Case 2
                         CMB_VariableEditor.Items.AddRange(BuildComboListVariableObjects.Split("|"c))
@@ -507,7 +508,7 @@ Partial Class GSCMgr_Form
                     CMB_VariableEditor.DropDownWidth = 1
                     For Each Itm As String In CMB_VariableEditor.Items
                         GWidth = g.MeasureString(Itm, CMB_VariableEditor.Font).Width
-                        If CMB_VariableEditor.DropDownWidth < GWidth Then
+                        If CMB_VariableEditor.DropDownWidth < GWidth + If(CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems, System.Windows.Forms.SystemInformation.VerticalScrollBarWidth + 5, 0) Then
                             CMB_VariableEditor.DropDownWidth = GWidth
                             If CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems Then
                                 ' A list longer than MaxDropDownItems shows a vertical scroll bar,
@@ -517,6 +518,7 @@ Partial Class GSCMgr_Form
                             End If
                         End If
                     Next
+                    g.Dispose()
 
                 End If
             End If
