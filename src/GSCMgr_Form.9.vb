@@ -80,6 +80,7 @@ Partial Friend Class GSCMgr_Form
                                 .Cell(CellPropertySettings.flexcpData, row, 4, row, 4) = "1"    'combo box
                             Else
                                 'There are no instances of this type: clear the number cell
+                                .TextMatrix(row, 4) = ""
                                 .Cell(CellPropertySettings.flexcpData, row, 4, row, 4) = "0"    'no combo
                             End If
 
