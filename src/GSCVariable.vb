@@ -1067,8 +1067,8 @@ ErrHandler:
                     BoundUpperSolver = ConvertPressure(UserUpper, UOM, BaseUnit, -1)
                 Case 7
                     'TEMP: Conversion to temperature always deals in degrees relative to the base.
-                    BoundLowerSolver = ConvertTemperature(UserLower, "deg. R", UOM)
-                    BoundUpperSolver = ConvertTemperature(UserUpper, "deg. R", UOM)
+                    BoundLowerSolver = ConvertTemperature(UserLower, UOM, "deg. R")
+                    BoundUpperSolver = ConvertTemperature(UserUpper, UOM, "deg. R")
 
                 Case Else
                     BoundLowerSolver = UserLower * GetConversionFactor(UnitFamilyIndex, UOM, BaseUnit)
