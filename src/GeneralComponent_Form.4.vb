@@ -32,7 +32,7 @@ Partial Friend Class GeneralComponent_Form
                 DisplaySpecWinCurveData(Me, FormJctObj, 2)
                 DisplaySpecWinCurveData(Me, FormJctObj, 3)
             ElseIf RowType = GridDataType.gridDataTypeFlowUnits Then
-                FormJctObj.SpecificJunctionType.FlowUnits = .Text
+                FormJctObj.SpecificJunctionType.FlowUnits = GetConstantGridFlowUnits_AFTInternal(FormJctObj.SpecificJunctionType.FlowType, .Text)
                 DisplaySpecWinCurveData(Me, FormJctObj, 2)
             ElseIf RowType = GridDataType.gridDataTypePressureParameter Then
             ElseIf RowType = GridDataType.gridDataTypePressureUnits Then
@@ -297,12 +297,14 @@ Partial Friend Class GeneralComponent_Form
             ' With no selection, the units are cleared and the user value is emptied.
             If .SelectedIndex < 0 Then
                 CMB_UserBaseAreaUnits.BindStart()
+                CMB_UserBaseAreaUnits.BindEnd()
                 TXT_UserBaseArea.Text = ""
             Else
                 Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
                     'Consider Rectangle and Circle all the same as NONE regarding the user base area and base area units.
                     Case 0, 1, 4, 5
                         CMB_UserBaseAreaUnits.BindStart()
+                        CMB_UserBaseAreaUnits.BindEnd()
                         TXT_UserBaseArea.Text = ""
                         CMB_UserBaseAreaUnits.Enabled = False
                         EnableTextBox(TXT_UserBaseArea, False, True, False)
