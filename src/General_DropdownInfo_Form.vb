@@ -30,7 +30,7 @@ Public Class General_DropdownInfo_Form
 
 
     Private Sub ArrangeForm()
-        CHK_DontShowAgain.Visible = False
+        CHK_DontShowAgain.Visible = (formUsage = formUsageEnum.formUsageFromStart)
         Me.Text = "Workspace Layers Quick Help"
         Dim NewPanel As New LayersQuickHelp_UC
         PNL_UCPanel.Controls.Add(NewPanel)
