@@ -243,11 +243,12 @@ Public Class General_GridInfo_Form
                 LayerApplySelectedTextParameters(ComponentData.objtypesEnum.objtypeBoth, -1)
 
                 ' When SplitPipeIntermediateElev_ConnectAndAdd leaves PipeIndex at 1, the split is
-                ' rolled back. The collected elevations, pipes and junctions are cleared, the live
+                ' rolled back. The collected elevations, names, pipes and junctions are cleared, the live
                 ' undo set is finalized, one workspace action set is undone, and the dialog stays
                 ' open.
                 If PipeIndex = 1 Then
                     SelectedElevations.Clear()
+                    NewJctNames.Clear()
                     NewPipes.Clear()
                     NewJcts.Clear()
 
