@@ -346,6 +346,7 @@ Friend Class General_Info_Form
             If BTN_OK.Visible Then
                 Call BTN_OK_Click(BTN_OK, New System.EventArgs())
             End If
+            Exit Sub
         End If
 
         BTN_Yes.Visible = False
@@ -416,7 +417,7 @@ Friend Class General_Info_Form
             If BTN_OK.Visible Then
                 Call BTN_OK_Click(BTN_OK, New System.EventArgs())
             End If
-
+            Exit Sub
         End If
 
         BTN_Yes.Visible = True
@@ -662,7 +663,7 @@ Friend Class General_Info_Form
 
                 ' if the first col is numberic assume the delta 0 and remaining as delta 0 elements
                 ' adjust the width of each column
-                .Columns.Add(HeaderCols(intCol))
+                If .Columns.Count < intCol Then .Columns.Add(HeaderCols(intCol))
 
             Next
 
