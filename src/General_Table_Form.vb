@@ -142,7 +142,7 @@ Friend Class General_Table_Form
     Private Sub LoadGridData(ByRef LocalRawData As RawDataSet, ByVal GRD As C1FlexGridClassic)
 
         With GRD
-            If LocalRawData.NumDataPoints > .Rows - FirstDataRowOffset Then .Rows = LocalRawData.NumDataPoints + FirstDataRowOffset + 1
+            If LocalRawData.NumDataPoints > .Rows - FirstDataRowOffset - 1 Then .Rows = LocalRawData.NumDataPoints + FirstDataRowOffset + 1
 
             If FirstDataRowOffset > 0 Then
                 .set_TextMatrix(1, 0, "Units")
@@ -335,9 +335,6 @@ Friend Class General_Table_Form
 
             Case mClear.Name
                 Call ClearRawData()
-                ' The header loaders do not fill the units row, so preferred units are written
-                ' back into it here.
-                Call LoadDefaultUnits()
 
             Case mImport.Name
                 ' The wait cursor set above is dropped before the import runs.
@@ -367,8 +364,10 @@ Friend Class General_Table_Form
         msgText = "Clear all data in table?"
         msgAnswer = ShowMessage(msgText, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me)
         If msgAnswer = DialogResult.Yes Then
-            ' The header is reloaded whether or not the user confirmed the clear.
+            ' The header is reloaded only when the user confirmed the clear.
             GRD_Data.Clear()
+        Else
+            Exit Sub
         End If
 
         ' Generic and multi-grid tables have no header rebuild here.
@@ -379,6 +378,10 @@ Friend Class General_Table_Form
                 Call LoadPAmbientTableHeader()
         End Select
 
+        ' The header loaders do not fill the units row, so preferred units are written
+        ' back into it here.
+        Call LoadDefaultUnits()
+
     End Sub
 
     Friend Sub ShowGenericTable(ByRef LocalRawData As RawDataSet, Optional ByVal TableName As String = "General Table")
@@ -387,7 +390,7 @@ Friend Class General_Table_Form
 
         Call LoadGenericTableHeader(LocalRawData, GRD_Data)
 
-        Call LoadGridData(LocalRawData, GRD_Data)
+        Call LoadGenericGridData(LocalRawData, GRD_Data)
 
         BTN_EditTransGrid.Visible = False
         BTN_Cancel.Visible = False
@@ -451,7 +454,7 @@ Friend Class General_Table_Form
         Dim GroupIndex As Integer
 
         With GRD
-            If LocalRawData.NumDataPoints > .Rows - FirstDataRowOffset Then .Rows = LocalRawData.NumDataPoints + FirstDataRowOffset + 1
+            If LocalRawData.NumDataPoints > .Rows - FirstDataRowOffset - 1 Then .Rows = LocalRawData.NumDataPoints + FirstDataRowOffset + 1
 
             If FirstDataRowOffset > 0 Then
                 .set_TextMatrix(1, 0, "Units")                  ' need to empty units column
