@@ -861,7 +861,7 @@ Friend Module GlobalDeclarations
         {TIME_INVERSE_UNITS, "1/seconds"},
         {KV_UNITS, "m3/hr/bar^0.5"},
         {ACCERATION_UNITS, "feet/sec2"},
-        {LINEAR_SPRING_UNITS, "lbf-ft"},
+        {LINEAR_SPRING_UNITS, "lbf/ft"},
         {POWER_PER_LENGTH_UNITS, "Btu/s-ft"},
         {SOUND_POWER_LEVEL_UNITS, "dB"}
     }
@@ -1497,12 +1497,14 @@ Friend Module GlobalDeclarations
             Dim headingFound As Integer
             Dim errorText As String
             Dim fileNumber As Integer
+            Dim fileOpened As Boolean = False
 
             Try
                 errLocation = "Opening " & INI_FileName
                 fileNumber = FreeFile()
                 ' Shared access lets other readers hold the INI open at the same time.
                 FileOpen(fileNumber, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                fileOpened = True
                 ' ReadSizingPrefs takes no file number, so it must run while this file is still
                 ' open, before FileClose.
                 ModelFileRead_Mod.LoadHeadingData(fileNumber, "[Sizing Preferences]", headingFound, False, False)
@@ -1515,11 +1517,12 @@ Friend Module GlobalDeclarations
                     ' Closed only after ReadSizingPrefs has finished with the open file.
                     FileClose(fileNumber)
                 Else
-                    If Not EOF(fileNumber) Then
+                    If fileOpened AndAlso Not EOF(fileNumber) Then
                         errorText = "Error reading " & INI_FileName & " Sizing Preferences. "
                         errorText = errorText & AppName & " default preferences were used."
                         If Not String.IsNullOrEmpty(errLocation) Then errorText = errorText & vbCrLf & errLocation
                         FileClose(fileNumber)
+                        Common_Mod.ShowMessage(errorText, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                     End If
                     ' Defaults are loaded before Write_INI, so the new section holds default
                     ' values rather than whatever was in memory.
@@ -1668,7 +1671,7 @@ Friend Module GlobalDeclarations
 
             ' With no stored password there is no prompt and the file opens as "Validated".
             If Password <> "" AndAlso Password IsNot Nothing Then
-                Dim passwordForm As New PasswordPrompt_Form
+                Using passwordForm As New PasswordPrompt_Form
                 Dim message As String
                 Dim result As DialogResult
                 With passwordForm
@@ -1709,6 +1712,7 @@ Friend Module GlobalDeclarations
                         End If
                     Loop
                 End With
+                End Using
             End If
             ' Reached only when no password is stored.
             Return "Validated"
