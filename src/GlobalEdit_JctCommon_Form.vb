@@ -34,6 +34,7 @@ Friend Class GlobalEdit_JctCommon_Form
 		
 		'First Check the current TextBoxes
 		Call TXT_InitialPressure_Leave(TXT_InitialPressure, New System.EventArgs())
+		If Output_Mod.IsHeatTransferModeled Then Call TXT_InitialTemperature_Leave(TXT_InitialTemperature, New System.EventArgs())
 		
 		'Check if any error.
 		If CloseFormFlag = False Then Exit Sub
