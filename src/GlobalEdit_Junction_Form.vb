@@ -406,6 +406,7 @@ Friend Class GlobalEdit_Junction_Form
             ' A fresh instance is shown here, while BTN_Cancel_Click closes the default instance.
             Dim result As DialogResult = FORMGlobalEditJctCommon.ShowDialog
             If result = System.Windows.Forms.DialogResult.Cancel Then CancelFlag = True
+            FORMGlobalEditJctCommon.Dispose()
         ElseIf OPT_JunctionTypes_Specific.Checked Then
             'If the selected junction list is not a list with all junctions, then show
             'the unique junction window.
@@ -1116,7 +1117,7 @@ Friend Class GlobalEdit_Junction_Form
     ''' <summary>
     ''' Rows with RowData 0 split the grid into runs. A run that contains a checked row has its
     ''' unchecked rows hidden and its checked rows shown. A run with none is collapsed at its first
-    ''' row. A checked row never ends a run.
+    ''' row. A checked row ends a run only when it is the last row.
     ''' </summary>
     Private Sub OPT_ShowGEParams_Selected_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_ShowGEParams_Selected.CheckedChanged
         If OPT_ShowGEParams_Selected.Checked = False Then Exit Sub
@@ -1138,6 +1139,10 @@ Friend Class GlobalEdit_Junction_Form
             For i = 1 To .Rows - 1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, i, 1, i, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
                     AreSelected = True
+                    If i = .Rows - 1 Then
+                        k = i
+                        HasRd0 = True
+                    End If
                 ElseIf .RowData(i) = 0 Or i = .Rows - 1 Then
                     If i = .Rows - 1 Then
                         k = i
@@ -1272,7 +1277,10 @@ Friend Class GlobalEdit_Junction_Form
         'Show the special window
         SelectSpecialForm.ShowDialog()
 
-        If FormWasCancelled(SelectSpecialForm) Then Exit Sub
+        If FormWasCancelled(SelectSpecialForm) Then
+            SelectSpecialForm.Dispose()
+            Exit Sub
+        End If
 
         ' The list is hidden while checks are set so it is not redrawn item by item.
         Me.LST_Junctions.Visible = False
@@ -1289,6 +1297,7 @@ Friend Class GlobalEdit_Junction_Form
             End If
         Next ItemIndex
         LST_Junctions.Visible = True
+        SelectSpecialForm.Dispose()
 
         If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.RENVEVIAListSelectedValue = 0 Then
             Me.LBL_JctCount.Text = CommonControls.BuildSelectedItemCountDescription(Me.LST_Junctions, MaxJctIndex, "Selected:")
@@ -1547,6 +1556,8 @@ Friend Class GlobalEdit_Junction_Form
 
         CMB_JunctionTypes.Enabled = False
         CMB_ExistingJunctions.Enabled = True
+
+        Call UpdateAppliedJcts()
 
         If CMB_ExistingJunctions.RENVEVIAListSelectedValue > 0 Then
             Dim JctCopyFrom As JunctionCommon
