@@ -164,6 +164,7 @@ Partial Class GlobalEdit_Pipe_Form
         PipeForm.FormUsage = specwinUsageEnum.specwinUsageGlobalEdit
         PipeForm.CurrentPipeIndex = 0
         Dim Result = PipeForm.ShowDialog(Me)
+        PipeForm.Dispose()
         ' On cancel the grid and directions stay as they were, but PipeObj(0) has already been
         ' replaced by a blank pipe.
         If Result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
@@ -286,6 +287,7 @@ Partial Class GlobalEdit_Pipe_Form
             SelectSpecial.ShowDialog(Me)
             ' A cancelled selection leaves the checks in LST_Pipes unchanged.
             If FormWasCancelled(SelectSpecial) = True Then
+                SelectSpecial.Dispose()
                 Exit Sub
             End If
 
@@ -308,6 +310,7 @@ Partial Class GlobalEdit_Pipe_Form
             LST_Pipes.Visible = True
 
         End With
+        SelectSpecial.Dispose()
 
         'Update the number of items description
         LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_Pipes, MaxPipeIndex, "Selected:")
@@ -401,6 +404,7 @@ Partial Class GlobalEdit_Pipe_Form
         With GRD_SpecificPipeChanges
             ' Row 0 is never expanded or collapsed here.
             For kk = 1 To .Rows - 1
+                .RowHidden(kk) = False
                 .IsCollapsed(kk) = False
             Next
         End With
@@ -435,6 +439,10 @@ Partial Class GlobalEdit_Pipe_Form
             For i = 1 To .Rows - 1
                 If .Cell(CellPropertySettings.flexcpChecked, i, 1, i, 1) = CellCheckedSettings.flexChecked Then
                     IsChecked = True
+                    If i = .Rows - 1 Then
+                        EndRowCollapse = i
+                        ObjectHasChecked = True
+                    End If
                 ElseIf .RowData(i) = 0 Or i = .Rows - 1 Then
                     If i = .Rows - 1 Then
                         EndRowCollapse = i
