@@ -8,22 +8,22 @@ Partial Class GlobalEdit_Pipe_Form
 
         ' Only the style changes here. Each heading takes its font name and size from its body
         ' label, and both 3a and 3b take theirs from the step 3 body.
-        LBL_Directions1.Font = New Font(LBL_Directions1_Body.Font.Name, LBL_Directions1_Body.Font.Size, If(StepNumberIn = 1, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions1, LBL_Directions1_Body, If(StepNumberIn = 1, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions1.ForeColor = If(StepNumberIn = 1, CurrentStepColorLabel, Color.Blue)
 
-        LBL_Directions2.Font = New Font(LBL_Directions2_Body.Font.Name, LBL_Directions2_Body.Font.Size, If(StepNumberIn = 2, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions2, LBL_Directions2_Body, If(StepNumberIn = 2, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions2.ForeColor = If(StepNumberIn = 2, CurrentStepColorLabel, Color.Blue)
 
-        LBL_Directions3a.Font = New Font(LBL_Directions3_Body.Font.Name, LBL_Directions3_Body.Font.Size, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions3a, LBL_Directions3_Body, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions3a.ForeColor = If(StepNumberIn = 3, CurrentStepColorLabel, Color.Blue)
 
-        LBL_Directions3b.Font = New Font(LBL_Directions3_Body.Font.Name, LBL_Directions3_Body.Font.Size, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions3b, LBL_Directions3_Body, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions3b.ForeColor = If(StepNumberIn = 3, CurrentStepColorLabel, Color.Blue)
 
-        LBL_Directions4.Font = New Font(LBL_Directions4_Body.Font.Name, LBL_Directions4_Body.Font.Size, If(StepNumberIn = 4, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions4, LBL_Directions4_Body, If(StepNumberIn = 4, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions4.ForeColor = If(StepNumberIn = 4, CurrentStepColorLabel, Color.Blue)
 
-        LBL_Directions5.Font = New Font(LBL_Directions5_Body.Font.Name, LBL_Directions5_Body.Font.Size, If(StepNumberIn = 5, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions5, LBL_Directions5_Body, If(StepNumberIn = 5, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions5.ForeColor = If(StepNumberIn = 5, CurrentStepColorLabel, Color.Blue)
 
         ' The lists hold six images in the order 1, 2, 3a, 3b, 4 and 5. Step 3 uses indexes 2 and
@@ -64,6 +64,13 @@ Partial Class GlobalEdit_Pipe_Form
         End If
 
         FlashCurrentStep()
+    End Sub
+
+    Private Sub SetHeadingFont(Heading As Control, Body As Control, Style As FontStyle)
+        Dim OldFont As Font = Heading.Font
+        Heading.Font = New Font(Body.Font.Name, Body.Font.Size, Style)
+        ' A font inherited from the parent or shared with the body label is still in use elsewhere.
+        If OldFont IsNot Body.Font AndAlso (Heading.Parent Is Nothing OrElse OldFont IsNot Heading.Parent.Font) Then OldFont.Dispose()
     End Sub
 
     Private Sub MakeNumberImageLists()
