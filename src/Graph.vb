@@ -273,7 +273,7 @@ Module Graph
                 Dim GraphUC As Graph_UC = GraphsList(idx)
                 GraphUC.lblFormat.Visible = False
                 GraphUC.GRA_Data.BorderOptions.Thickness = 3
-                gf.GRA_Data.BorderOptions.Visibility = DevExpress.Utils.DefaultBoolean.True
+                GraphUC.GRA_Data.BorderOptions.Visibility = DevExpress.Utils.DefaultBoolean.True
                 If idx = 0 Then
                     ' Chr(20) separates the label from the Y-axis title in Tag. The visible label
                     ' text leaves it out.
@@ -391,6 +391,7 @@ Module Graph
             Try
                 val1 = list.Item(i).Substring(0, 2)
                 val2 = list.Item(i).Substring(2, 6)
+                val3 = ""
                 If list.Item(i).Length > 8 Then val3 = list.Item(i).Substring(8)
                 If CInt(val2) = oldval Then
                     val2 = newval.ToString.PadLeft(6, "0"c)
