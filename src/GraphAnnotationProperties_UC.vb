@@ -140,7 +140,9 @@ Public Class GraphAnnotationProperties_UC
         Else
             Dim b As RectangleF = e.Bounds
             If e.Row.Level = 0 Then
-                e.Graphics.DrawString(e.Caption, New Font(Me.Font, FontStyle.Bold), Brushes.Black, New Point(e.Bounds.Location.X + 24, e.Bounds.Location.Y + 2))
+                Using boldFont As New Font(Me.Font, FontStyle.Bold)
+                    e.Graphics.DrawString(e.Caption, boldFont, Brushes.Black, New Point(e.Bounds.Location.X + 24, e.Bounds.Location.Y + 2))
+                End Using
             Else
                 b.Inflate(-1, -1)
                 e.Graphics.FillRectangle(FillBrush, b)
@@ -187,6 +189,7 @@ Public Class GraphAnnotationProperties_UC
     Private Sub RepositoryItemButtonEdit2_ButtonPressed(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles RepositoryItemButtonEdit2.ButtonPressed
         Dim ScenariosDialog As New SelectScenario_Form
         If CurrentAnnotations.Count > 1 Then
+            ScenariosDialog.Dispose()
             Return
         End If
         ScenarioMgr.ClearSelectedScenarios()
@@ -205,8 +208,10 @@ Public Class GraphAnnotationProperties_UC
             End If
         End If
         ScenariosDialog.ShowDialog(Me)
+        Dim ScenariosResult = ScenariosDialog.DialogResult
+        ScenariosDialog.Dispose()
         ' On cancel the annotation keeps its previous scenarios.
-        If ScenariosDialog.DialogResult = DialogResult.Cancel Then
+        If ScenariosResult = DialogResult.Cancel Then
             ScenarioMgr.ClearSelectedScenarios()
             Exit Sub
         End If
@@ -237,6 +242,7 @@ Public Class GraphAnnotationProperties_UC
             GraphFormatSeriesform.StartPosition = FormStartPosition.CenterParent
             GraphFormatSeriesform.SetSeries(DirectCast(CurrentAnnotations(0), GraphAnnotation).GraphAnnotationUI.Chart, DirectCast(CurrentAnnotations(0), GraphAnnotation))
             GraphFormatSeriesform.ShowDialog()
+            GraphFormatSeriesform.Dispose()
             DirectCast(CurrentAnnotations(0), GraphAnnotation).GraphAnnotationUI.ApplyProperties()
         Else
             ShowMessage("There is no data to format. Specify a Graph Definition and Generate first.", MessageBoxButtons.OK, MessageBoxIcon.Information)
