@@ -13,6 +13,7 @@ Friend Class GraphAnnotation_Form
     Friend Property IsNew() As Boolean
     Dim OldFont As Font, oldtext As String = ""
     Dim OldBorderStyle As CustomBorder
+    Dim OldShapeKind As ShapeKind
     Dim OldBorderColor As Color, OldBorderThickness As Integer, OldTextAlign As StringAlignment, OldBackColor As Color, OldForeColor As Color, OldConnectorStyle As AnnotationConnectorStyle
     Dim CurrentFont As Font
     Dim loaded As Boolean
@@ -43,6 +44,7 @@ Friend Class GraphAnnotation_Form
         OldFont = CurrentLabel.Font
         CurrentFont = CurrentLabel.Font
         OldBorderStyle = CurrentLabel.Border
+        OldShapeKind = CurrentLabel.ShapeKind
         OldBorderColor = CurrentLabel.Border.Color
         OldBorderThickness = CurrentLabel.Border.Thickness
         OldBackColor = CurrentLabel.BackColor
@@ -129,6 +131,7 @@ Friend Class GraphAnnotation_Form
             CurrentLabel.TextColor = OldForeColor
             CurrentLabel.TextAlignment = OldTextAlign
             CurrentLabel.ConnectorStyle = OldConnectorStyle
+            CurrentLabel.ShapeKind = OldShapeKind
         Catch ex As Exception
 
         End Try
