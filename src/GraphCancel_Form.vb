@@ -26,9 +26,9 @@ Friend Class GraphCancel_Form
 
             MyBase.Show()
 
-            ' Overrides the Y from above using the primary screen, e.g. height 1080, form 120: 540
+            ' Overrides the Y from above using the current screen, e.g. top 0, height 1080, form 120: 540
             ' - 60 - 40 = 440.
-            Me.Top = (Screen.PrimaryScreen.Bounds.Height / 2) - (Me.Height / 2) - 40
+            Me.Top = currentScreen.Bounds.Top + (currentScreen.Bounds.Height / 2) - (Me.Height / 2) - 40
 
         End If
         Me.BringToFront()
