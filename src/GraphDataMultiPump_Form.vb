@@ -229,17 +229,15 @@ Friend Class GraphDataMultiPump_Form
                 Else
                     EnableCheckboxes(Workspace_Mod.JctIndexFromTag(tag), newNode)
                     newNode.Checked = ExistingPump.show
-                    newNode.SetValue(clAOR, ExistingPump.showAOR)
-                    newNode.SetValue(clCatalog, ExistingPump.showCatalog)
-                    newNode.SetValue(clCorrected, ExistingPump.showCorrected)
-                    newNode.SetValue(clCorrection, ExistingPump.showCorrection)
-                    newNode.SetValue(clFull, ExistingPump.showFull)
-                    newNode.SetValue(clMin, ExistingPump.ShowMin)
-                    newNode.SetValue(clPOR, ExistingPump.showPOR)
-                    ' EnableCheckboxes runs after the restore, so every column it writes ends with
-                    ' its value rather than the restored one; only the node's checked state stays
-                    ' as restored.
-                    EnableCheckboxes(Workspace_Mod.JctIndexFromTag(tag), newNode)
+                    ' EnableCheckboxes runs before the restore; restored values go only into
+                    ' visible cells it left applicable (not Nothing).
+                    RestoreCell(newNode, clAOR, ExistingPump.showAOR)
+                    RestoreCell(newNode, clCatalog, ExistingPump.showCatalog)
+                    RestoreCell(newNode, clCorrected, ExistingPump.showCorrected)
+                    RestoreCell(newNode, clCorrection, ExistingPump.showCorrection)
+                    RestoreCell(newNode, clFull, ExistingPump.showFull)
+                    RestoreCell(newNode, clMin, ExistingPump.ShowMin)
+                    RestoreCell(newNode, clPOR, ExistingPump.showPOR)
                 End If
             Next
         Catch ex As Exception
@@ -256,6 +254,9 @@ Friend Class GraphDataMultiPump_Form
             Me.ResumeLayout()
         End Try
     End Function
+    Private Sub RestoreCell(ByVal nd As TreeListNode, ByVal col As DevExpress.XtraTreeList.Columns.TreeListColumn, ByVal value As Boolean)
+        If nd.GetValue(col) IsNot Nothing AndAlso col.Visible Then nd.SetValue(col, value)
+    End Sub
     Public Sub EnableCheckboxes(ByVal idx As Integer, ByVal nd As DevExpress.XtraTreeList.Nodes.TreeListNode)
         ' idx > 0 is a real pump junction; anything else gets the composite treatment.
         If idx > 0 Then
@@ -368,9 +369,11 @@ Friend Class GraphDataMultiPump_Form
             ' On the composite row (index 0), catalog and corrected act as an either-or pair:
             ' clicking one sets it True and the other False.
             If Me.tvw.FocusedColumn.Name = Me.clCatalog.Name And tvw.FocusedNode.GetValue(clIndex) = 0 Then
+                e.NewValue = True
                 tvw.FocusedNode.SetValue(clCatalog, True)
                 tvw.FocusedNode.SetValue(clCorrected, False)
             ElseIf Me.tvw.FocusedColumn.Name = Me.clCorrected.Name And tvw.FocusedNode.GetValue(clIndex) = 0 Then
+                e.NewValue = True
                 tvw.FocusedNode.SetValue(clCorrected, True)
                 tvw.FocusedNode.SetValue(clCatalog, False)
             End If
