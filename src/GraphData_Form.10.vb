@@ -111,10 +111,10 @@ Partial Friend Class GraphData_Form
 				.FixedAlignment(J) = AlignmentSettings.flexAlignCenterCenter
 
 			Else
-				' With no usable group path, a profile path type of 1 (group-based) is reset to 0
+				' With no usable group path, a gradeline path type of 1 (group-based) is reset to 0
 				' (pipe list), so validation never reads from an empty group grid.
-				If cmb_ProfilePathType.SelectedIndex = 1 Then
-					cmb_ProfilePathType.SelectedIndex = 0
+				If cmb_GradelinePathType.SelectedIndex = 1 Then
+					cmb_GradelinePathType.SelectedIndex = 0
 				End If
 			End If
 		End With
@@ -317,9 +317,9 @@ Partial Friend Class GraphData_Form
 				If VarError Then
 					' don't check if these differ...
 				Else
-					' Val always reads a period as the decimal separator, whatever the current
-					' culture. The other tabs compare with CDbl instead.
-					If Val(txt_SystemFlowEnd.Text) <= Val(txt_SystemFlowStart.Text) Then
+					' CDbl reads the decimal separator of the current culture, as the other tabs
+					' do.
+					If CDbl(txt_SystemFlowEnd.Text) <= CDbl(txt_SystemFlowStart.Text) Then
 						ErrorProvider1SetError(txt_SystemFlowEnd, "Value must be greater than Start Flow")
 						VarError = True
 					End If
