@@ -275,14 +275,16 @@ Partial Friend Class GraphData_Form
 
             ResizeMe()
         Catch ex As Exception
+            LoadFlag = False
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            Exit Sub
         Finally
             If Me.TopLevel Then
             Else
                 Me.Visible = True
             End If
         End Try
-        ' This block runs whenever the Try did not exit early, including after an exception was
-        ' swallowed.
+        ' This block runs only when the Try neither exited early nor raised an exception.
         lbl_ProfileAnimate.Visible = False
         lbl_ProfileXUnits.Visible = True
         lbl_ProfileParameterY2.Visible = False
