@@ -55,6 +55,7 @@ Partial Friend Class GraphData_Form
                 category = ComponentData.JctTransGraphOutputParams(JctTransGraphOutputParamsEnum).UnitType
                 If category = -1 Then
                     UnitCombo.BindStart()
+                    UnitCombo.BindEnd()
                 Else
                     ' Same value as category. The reload is passed the parameter's unit type.
                     Dim Selected As Integer = ComponentData.JctTransGraphOutputParams(JctTransGraphOutputParamsEnum).UnitType
@@ -641,6 +642,7 @@ Partial Friend Class GraphData_Form
         Dim PIndex As Integer
 
         NumPipes = List1.CheckedItems.Count()
+        ReDim SelectedPipeTags(0)
 
         For lidx = 0 To List1.Items.Count() - 1
             If List1.GetItemCheckState(lidx) = CheckState.Indeterminate Or _
@@ -797,7 +799,7 @@ Partial Friend Class GraphData_Form
                             End If
                         End If
                     Else
-                        If .PipeTagCommon = CInt(GRD_ProfilePipes.TextMatrix(Row, Col)) Then
+                        If .PipeTagCommon <> CInt(GRD_ProfilePipes.TextMatrix(Row, Col)) Then
                             If .PipeTagFirst = .PipeTagCommon Then
                                 .PipeTagCommon = .PipeTagLast
                             Else
