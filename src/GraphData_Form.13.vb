@@ -104,7 +104,7 @@ Partial Friend Class GraphData_Form
                                 End If
                             End If
                         Else
-                            If .PipeTagCommon = CInt(GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col)) Then
+                            If .PipeTagCommon <> CInt(GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col)) Then
                                 If .PipeTagFirst = .PipeTagCommon Then
                                     .PipeTagCommon = .PipeTagLast
                                 Else
@@ -411,13 +411,14 @@ Partial Friend Class GraphData_Form
 
 #Region "Multi-Transient"
     Public Sub TransientOutInfoAdd(ByVal idx As Integer)
-        ' If the scenario already has a cached pipe table, nothing is reread. The three Add calls
+        ' If the scenario already has a cached pipe table, nothing is reread. The two Add calls
         ' below would throw on a key that is already present.
         If FORMGraph.GraphGrTransObj.TransOutInfoPipes.ContainsKey(idx) Then Exit Sub
 
         Dim info As New GraphTransient.TransientInfo
 
         TransOutFile.OpenFile(False, idx, False, False)
+        Try
         ' The tag tables are copied into new dictionaries, so the cache does not depend on the
         ' file's own tables after the file is closed.
         FORMGraph.GraphGrTransObj.TransOutInfoPipes.Add(idx, New Dictionary(Of Integer, Integer)(TransOutFile.PipeTagTable))
@@ -430,9 +431,11 @@ Partial Friend Class GraphData_Form
         info.StopTimeSeconds = TransOutFile.GetStopTimeSecondsForData()
         info.TimeStepSeconds = TransOutFile.GetTimeStepSecondsForData()
         info.XTSFlag = TransOutFile.XTSFlag
-        FORMGraph.GraphGrTransObj.TransOutInfoTransientInfo.Add(idx, info)
+        FORMGraph.GraphGrTransObj.TransOutInfoTransientInfo(idx) = info
 
-        TransOutFile.CloseFile()
+        Finally
+            TransOutFile.CloseFile()
+        End Try
 
     End Sub
 
@@ -481,6 +484,10 @@ Partial Friend Class GraphData_Form
                 'need to add error message for pipe tags that are not in pipeobj (deleted pipes)
                 For Each tag As Integer In checklist
                     pipeIDX = PipeIndexFromTag(tag)
+                    If Not FORMGraph.GraphGrTransObj.TransOutInfoPipes(ScenarioIDX).ContainsKey(tag) Then
+                        strList &= "P" & tag & ", "
+                        Continue For
+                    End If
                     If AllPipesInletOutletOnly Then
                         ' In inlet/outlet-only mode, only the stored output type matters. Types 4
                         ' and 5 are listed.
