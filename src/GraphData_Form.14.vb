@@ -481,16 +481,15 @@ Partial Friend Class GraphData_Form
         Dim Index As Integer                'Temp variable for pump index number
         Dim TempTag() As Integer            'Temp variable for storing pump tag numbers
 
-        ' Arrays are sized for every pump component and used from index 1. Only pumps with an
-        ' empty JctClosedBy are counted.
+        ' Arrays are sized for every pump component and used from index 1. Outside transient XTS,
+        ' only pumps with an empty JctClosedBy are counted.
         ReDim PumpData(ComponentData.NumberOfComponentTypes(17))
         ReDim TempTag(ComponentData.NumberOfComponentTypes(17))
         NumPumpsWithFlow = 0
 
         For i = 1 To ComponentData.NumberOfComponentTypes(17)
 
-            ' Under transient XTS analysis this test skips every pump, so NumPumpsWithFlow stays 0
-            ' and no pumps are listed.
+            ' Under transient XTS analysis every pump is counted without the JctClosedBy test.
             If FORMMDI.AnalysisType <> analysisTypeEnum.analysisTypeTransientXTS Then             ' pumps are always active in transient XTS
 
                 With JctPump(i)
@@ -502,6 +501,9 @@ Partial Friend Class GraphData_Form
                     End If
                 End With
 
+            Else
+                NumPumpsWithFlow += 1
+                TempTag(NumPumpsWithFlow) = JctPump(i).Number
             End If
 
         Next
