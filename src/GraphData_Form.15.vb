@@ -399,6 +399,7 @@ Partial Friend Class GraphData_Form
             With JctObj(index)
                 SystemJctData(SysJctIndex).Number = ToSTR(iList(SysJctIndex))
                 SystemJctData(SysJctIndex).JctName = .Name
+                SystemJctData(SysJctIndex).ListString = SystemJctData(SysJctIndex).Number & "  " & .Name
             End With
         Next
         ' A failed flow read is ignored so the junction list still loads; those entries then have
