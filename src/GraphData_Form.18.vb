@@ -227,7 +227,7 @@ Partial Friend Class GraphData_Form
                             Graphics.NumSetTitles(l + 1) = MinDesignAlertDescriptionY2
                             FORMGraph.GRA_Data.Series(l - 1).Visible = DesignAlertsAvail(1)
                             FORMGraph.GRA_Data.Series(l).Visible = DesignAlertsAvail(1)
-                            l = l + 1
+                            l = l + 2
                         Else
                             If MaxDesignAlertExistsY2 Then
                                 Graphics.NumSetTitles(l) = MaxDesignAlertDescriptionY2
