@@ -44,6 +44,7 @@ Partial Friend Class GraphData_Form
         ' built, and it indexes PumpStationInfo.
         Dim ModJctIndex() As Integer = New Integer(NumPumpsInCurve) {}
         Dim ShowMisaVoFeatures As Boolean = False
+        Dim AnySolveFailed As Boolean = False
 
         ' The text in CurveExplanationString is only built outside EXE mode.
         If EXE_Mode = False Then ShowMisaVoFeatures = True
@@ -165,17 +166,20 @@ Partial Friend Class GraphData_Form
                 ElseIf k = N Then
                     PumpFlowOfCompositeArray(j, k) = FindPumpFlowForGivenDP _
                                                     (i, Speed(j), PumpDP, ErrFlag)
+                    AnySolveFailed = AnySolveFailed Or ErrFlag
                 ElseIf ShowCorrectedCurves Then
                     PumpFlowOfCompositeArray(j, k) = FindPumpFlowForGivenDP _
                                                     (i, Speed(j), PumpDP, ErrFlag,
                                                     PumpFlowOfCompositeArray(j, k + 1), ShowCorrectedCurves,
                                                     PumpStationInfo(ModJctIndex(j)).PumpStationPipingdP)
+                    AnySolveFailed = AnySolveFailed Or ErrFlag
                 Else
                     ' Solving from the top down lets each row start from the flow found one row
                     ' higher in pressure, k + 1.
                     PumpFlowOfCompositeArray(j, k) = FindPumpFlowForGivenDP _
                                                     (i, Speed(j), PumpDP, ErrFlag,
                                                     PumpFlowOfCompositeArray(j, k + 1))
+                    AnySolveFailed = AnySolveFailed Or ErrFlag
                 End If
 
                 'Add the pressure in graph units
@@ -249,6 +253,7 @@ Partial Friend Class GraphData_Form
             End If
 
         Next
+        If AnySolveFailed Then ErrFlag = True
         'Finally, place these values in CompositePumpCurveData--the thing to be graphed!
         If ShowCorrectedCurves Then
 
@@ -406,7 +411,7 @@ Partial Friend Class GraphData_Form
             End If
 
         Loop
-        If Iterations > MaxIterations Then WriteLog() : FindPumpFlowForGivenDP = FlowGuess : ErrFlag = True
+        If Iterations > MaxIterations Then WriteLog() : FindPumpFlowForGivenDP = FlowGuess : ErrFlag = True : Exit Function
         FindPumpFlowForGivenDP = CType(Flow, Single)
 
     End Function
