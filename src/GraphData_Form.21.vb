@@ -122,12 +122,11 @@ Partial Class GraphData_Form
         ' CheckedChanged also fires when the option is unchecked; only the newly checked option
         ' should enable the range boxes.
         If opt_PvSFlowRangeUser.Checked = False Then Exit Sub
+        txt_PvSFlowStart.Enabled = True
+        txt_PvSFlowEnd.Enabled = True
         With txt_PvSFlowStart
             If .Visible And .Enabled Then .Focus()
         End With
-
-        txt_PvSFlowStart.Enabled = True
-        txt_PvSFlowEnd.Enabled = True
         tl_PvSFlowRateUser.Visible = True
         lbl_PvSFlowRateUser.Visible = True
         ValidateMe()
@@ -308,7 +307,7 @@ Partial Class GraphData_Form
                     Next Index
                 End With
 
-                If WkspGroups.NumGroups > 0 Then
+                If WkspGroups IsNot Nothing AndAlso WkspGroups.NumGroups > 0 Then
                     ReDim GroupChecked(WkspGroups.NumGroups)
                     With GRD_ProfilePipes
                         Dim GroupIndex As Integer
@@ -361,7 +360,7 @@ Partial Class GraphData_Form
                     Next PipeCount
                 End With
 
-                If WkspGroups.NumGroups > 0 Then
+                If WkspGroups IsNot Nothing AndAlso WkspGroups.NumGroups > 0 Then
                     With GRD_ProfilePipes
                         Dim TruRow As Integer
                         ' Every grid row carrying the same group number gets checked, not just the
