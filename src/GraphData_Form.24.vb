@@ -107,7 +107,7 @@ Partial Friend Class GraphData_Form
     Private Sub BTN_SelectGridPair_All_Click(sender As Object, e As EventArgs) Handles btn_SelectGridPair_All.Click
         Dim Index As Integer = 0
         With GRD_ForcesGraphData
-            .Cell(CellPropertySettings.flexcpChecked, 1, Index, .Rows - 1, Index) = CellCheckedSettings.flexChecked
+            If .Rows > 1 Then .Cell(CellPropertySettings.flexcpChecked, 1, Index, .Rows - 1, Index) = CellCheckedSettings.flexChecked
         End With
         SetForceCheckList()
     End Sub
@@ -225,8 +225,8 @@ Partial Friend Class GraphData_Form
         ' Start and stop are filled only when empty, so values the user typed survive switching
         ' between options. The stored time is converted from TransientControl.TimeUnits into the
         ' units currently selected for the X axis.
-        If String.IsNullOrEmpty(txt_XTSTimeRangeStart.Text) Then txt_XTSTimeRangeStart.Text = ToSTR(ComponentData.TransientControl.StartTimeSeconds * GetConversionFactor(24, ComponentData.TransientControl.TimeUnits, cmb_XTSXUnits.RENVEVIAListSelectedNameText()))
-        If String.IsNullOrEmpty(txt_XTSTimeRangeStop.Text) Then txt_XTSTimeRangeStop.Text = ToSTR(ComponentData.TransientControl.StopTimeSeconds * GetConversionFactor(24, ComponentData.TransientControl.TimeUnits, cmb_XTSXUnits.RENVEVIAListSelectedNameText()))
+        If String.IsNullOrEmpty(txt_XTSTimeRangeStart.Text) Then txt_XTSTimeRangeStart.Text = ToSTR(ComponentData.TransientControl.StartTime * GetConversionFactor(24, ComponentData.TransientControl.TimeUnits, cmb_XTSXUnits.RENVEVIAListSelectedNameText()))
+        If String.IsNullOrEmpty(txt_XTSTimeRangeStop.Text) Then txt_XTSTimeRangeStop.Text = ToSTR(ComponentData.TransientControl.StopTime * GetConversionFactor(24, ComponentData.TransientControl.TimeUnits, cmb_XTSXUnits.RENVEVIAListSelectedNameText()))
 
         ValidateMe()
     End Sub
