@@ -181,6 +181,7 @@ Partial Friend Class GraphData_Form
       ' The output file is opened for this scenario and closed again below, so every file read
       ' must happen between these two calls.
       Call .OpenFile(False, ScenarioIndex, False, False)
+      Try
       Dim FileStartTime_s = TransOutFile.GetStartTimeSecondsForData
       Dim FileStopTime_s = TransOutFile.GetStopTimeSecondsForData
       Dim FileDeltaT_s = TransOutFile.GetTimeStepSecondsForData
@@ -218,10 +219,12 @@ Partial Friend Class GraphData_Form
       ' unsnapped.
       Dim StartTimeStepInFile As Integer = TransOutFile.GetNearestTimeStepInFile(StartTime_s)
       Dim StopTimeStepInFile As Integer = TransOutFile.GetNearestTimeStepInFile(StopTime_s)
-      Call TransOutFile.CloseFile(False)
       Return New AFTGraphFunctions.AFTGraphInstruction_Standard.TimeRangeInfo(StartTimeStepInFile, CStr(StartTime_s),
                                                                               StopTimeStepInFile, CStr(StopTime_s),
                                                                               FileFreq)
+      Finally
+        Call TransOutFile.CloseFile(False)
+      End Try
     End With
   End Function
 
@@ -298,6 +301,7 @@ Partial Friend Class GraphData_Form
         AFTGraphInstruction = BuildAFTGraphInstruction()
       Catch ex As Exception
         WriteLog(ex)
+        Return False
       End Try
 
       If NumGraphAnnotationsSelected() > 1 Then
@@ -485,7 +489,7 @@ Partial Friend Class GraphData_Form
               If CType(docGraphs(Item).GraphAxisY.Title, ChartElement).Tag.ToString <> CType(docGraphs(Item).GraphAxisY.Title, Title).Text Then Format.FormatChildList(Item - 1).KeepY = CType(docGraphs(Item).GraphAxisY.Title, Title).Text
               If CType(docGraphs(Item).GraphAxisY2.Title, ChartElement).Tag Is Nothing Then
               Else
-                If CType(docGraphs(Item).GraphAxisY2.Title, ChartElement).Tag.ToString <> CType(FORMGraph.GraphAxisY2.Title, Title).Text Then Format.FormatChildList(Item - 1).KeepY2 = CType(docGraphs(Item).GraphAxisY2.Title, Title).Text
+                If CType(docGraphs(Item).GraphAxisY2.Title, ChartElement).Tag.ToString <> CType(docGraphs(Item).GraphAxisY2.Title, Title).Text Then Format.FormatChildList(Item - 1).KeepY2 = CType(docGraphs(Item).GraphAxisY2.Title, Title).Text
               End If
             End If
 
