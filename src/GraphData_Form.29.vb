@@ -121,7 +121,7 @@ Partial Class GraphData_Form
                 ' its child list in chart order.
                 If ChartIdx = 0 Then
                     ParentFormat = NewFormat
-                Else
+                ElseIf ParentFormat IsNot Nothing Then
                     ParentFormat.FormatChildList.Add(NewFormat)
                 End If
             Next
@@ -136,7 +136,7 @@ Partial Class GraphData_Form
         If MODAL Then
             ' Modal windows paint in the plain control colour. Otherwise the colour shows the
             ' graph state: new and unnamed, format changed, or unchanged.
-            e.Graphics.FillRectangle(New SolidBrush(SystemColors.Control), e.Graphics.ClipBounds)
+            e.Graphics.FillRectangle(SystemBrushes.Control, e.Graphics.ClipBounds)
             For Each ctrl As Control In c.Controls
                 If TypeOf ctrl Is Panel Then
                     ' BackColor is assigned only when it differs, so each paint does not
@@ -350,7 +350,7 @@ Partial Class GraphData_Form
 
                 Dim PnlHeight As Integer
                 If PNL_Center Is Nothing Then
-                    PnlWidth = Me.pnlBottom.Top
+                    PnlWidth = Me.Width + 6
                     PnlHeight = Me.Height - 42 + 2
                     Me.pnlBottom.Height = 42
                     If Me.Enabled Then
@@ -702,7 +702,7 @@ Partial Class GraphData_Form
     End Sub
 
     Private Sub chklst_Forces_MouseMove(sender As Object, e As MouseEventArgs) Handles chklst_Forces.MouseMove, chklist_PFAForces.MouseMove
-        chklst_Forces_ShowTooltip(e)
+        If sender Is chklst_Forces Then chklst_Forces_ShowTooltip(e)
 
     End Sub
     Private Sub chklst_Forces_ShowTooltip(e As MouseEventArgs)
