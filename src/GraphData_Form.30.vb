@@ -72,9 +72,9 @@ Partial Friend Class GraphData_Form
             frmF.Left = Me.Location.X
         Else
             frmF.Top = cx.PointToScreen(New Point(0, 0)).Y - 160 - 8
-            ' When not modal, the pop-up is right-aligned with a 5 px margin from the offset given
-            ' by Me.PointToScreen(Me.Location).
-            frmF.Left = Me.PointToScreen(Me.Location).X + Me.Width - frmF.Width - 5
+            ' When not modal, the pop-up is right-aligned with the form's right edge, with a 5 px
+            ' margin.
+            frmF.Left = Me.PointToScreen(New Point(0, 0)).X + Me.Width - frmF.Width - 5
         End If
         ' frmFLostFocus removes this handler each time it runs, so the pop-up closes the first
         ' time it loses activation after showing.
@@ -295,7 +295,7 @@ Partial Friend Class GraphData_Form
         lst_PFAPipeStationSelected.SelectedIndex = -1
         ' Tag must be a string of at least two characters, or Substring throws.
         If e.Node.Tag.Substring(0, 2) = "px" Then
-            btn_TransientPipeSelectAddPipe.Enabled = False
+            btn_PFAPipeStationSelectAdd.Enabled = False
         ElseIf e.Node.Tag.Substring(0, 2) = "po" And e.Node.Tag.Length <= 6 Then
             btn_PFAPipeStationSelectAdd.Enabled = False
         Else
@@ -608,8 +608,8 @@ Partial Friend Class GraphData_Form
                 If chk_PvSShowIndividualPumpCurves.Enabled Then
                     If chk_PvSShowIndividualPumpCurves.Visible Then
                     Else
-                        chk_PvSShowIndividualPumpCurves.Visible = False
-                        lbl_PvSShowIndividualPumpCurves.Visible = False
+                        chk_PvSShowIndividualPumpCurves.Visible = True
+                        lbl_PvSShowIndividualPumpCurves.Visible = True
 
                     End If
                 Else
