@@ -441,7 +441,7 @@ Partial Friend Class GraphData_Form
         Else
             selecform.StartPosition = FormStartPosition.Manual
             selecform.Top = Me.PointToScreen(New Point(0, 0)).Y
-            selecform.Left = Me.PointToScreen(Me.Location).X - selecform.Width
+            selecform.Left = Me.PointToScreen(New Point(0, 0)).X - selecform.Width
         End If
 
         ' Cancel leaves the stored list unchanged, and the labels below are still refreshed from
