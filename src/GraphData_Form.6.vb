@@ -48,10 +48,10 @@ Partial Friend Class GraphData_Form
                 ' The output file holds the total pipe length in feet, and a station's distance is
                 ' a fraction of it. For example, a 1000 ft pipe with 10 compute sections gives
                 ' 1000 * 3 / 10 = 300 ft at section 3. Section 0 is the inlet, at 0.
-                sectlens = TransOutFile.GetPipeInputValue(PipeIndex, TransientOutputFile.PipeInputDataEnum.pipeinputLenTotFeet, 0) * (PipeSection) / TransOutFile.PipeNumComputeSec(PipeIndex)
+                sectlens = TransOutFile.GetPipeInputValue(transPipeIndex, TransientOutputFile.PipeInputDataEnum.pipeinputLenTotFeet, 0) * (PipeSection) / TransOutFile.PipeNumComputeSec(transPipeIndex)
                 ' The last section takes the pipe's own total length rather than the product of
                 ' the division, so the outlet label matches the pipe's input length.
-                If PipeSection = TransOutFile.PipeNumComputeSec(PipeIndex) Then
+                If PipeSection = TransOutFile.PipeNumComputeSec(transPipeIndex) Then
                     sectlens = GlobalDeclarations.PipeObj(PipeIndex).LengthTotalFeet
                 End If
                 pipelenu_Renamed = sectlens * pipeconversion
@@ -63,7 +63,7 @@ Partial Friend Class GraphData_Form
                 eleunits = GlobalDeclarations.PipeObj(PipeIndex).ElevationUnits
                 eleconversion = Units_Mod.GetConversionFactor(UnitTypeEnum.UnitTypeLength, "feet", eleunits)
                 transPipeIndex = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, PipeObj(PipeIndex).Number, 0)
-                sectelev = TransOutFile.GetPipeZSecElev(PipeIndex, PipeSection)
+                sectelev = TransOutFile.GetPipeZSecElev(transPipeIndex, PipeSection)
                 eleu = sectelev * eleconversion
                 pipeeltext = (FormattedNumber(eleu, eleu, eleu, OutputData.Digits) + " " + eleunits)
             End If
