@@ -134,6 +134,7 @@ Partial Friend Class GraphData_Form
 			Case GlobalDeclarations.PipeOutputParameters.OUT_PIPE_TSAT_IN, GlobalDeclarations.PipeOutputParameters.OUT_PIPE_TSAT_OUT
 				GraphProfile = GlobalDeclarations.GraphProfileEnum.GraphProfileTemperatureSaturation
 			Case GlobalDeclarations.PipeOutputParameters.OUT_PIPE_TSUPHEAT_IN
+				GraphProfile = GlobalDeclarations.GraphProfileEnum.GraphProfileTemperatureSuperheat
 			Case GlobalDeclarations.PipeOutputParameters.OUT_PIPE_TSUPHEAT_OUT
 				GraphProfile = GlobalDeclarations.GraphProfileEnum.GraphProfileTemperatureSuperheat
 			Case GlobalDeclarations.PipeOutputParameters.OUT_PIPE_HDYN
@@ -433,11 +434,10 @@ Partial Friend Class GraphData_Form
                 End With
             Case Else
                 With List1
-                    ' Outside solutions mode the anchor is the last entry in CheckedItems. That
-                    ' collection lists items in list order, so the anchor is the highest-indexed
-                    ' checked item. GetItemChecked below is True for indeterminate items as well
+                    ' Outside solutions mode the anchor is the selected item, which is checked.
+                    ' GetItemChecked below is True for indeterminate items as well
                     ' as checked ones.
-                    ProfParams = CInt(List1.CheckedItems.Item(List1.CheckedItems.Count - 1).Value)
+                    ProfParams = CInt(List1.SelectedItem.Value)
                     UnitType = PipeOutputParams(PipeProfileParameters(ProfParams).InletPipeOutputType).UnitType
 
                     For i As Integer = 0 To .Items.Count - 1
