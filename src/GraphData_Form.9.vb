@@ -317,8 +317,8 @@ Partial Friend Class GraphData_Form
                 JctPathTagsOrdered(1) = JctAtEndList(0)
                 PipePathTagsOrdered(SelectedPipeTags.Count) = EndJctList(1)
                 JctPathTagsOrdered(SelectedPipeTags.Count + 1) = JctAtEndList(1)
-                PipeFlowDirections(1) = 1
-                JctNumber = PipeObj(PipeIndex1).DownstreamJctLabel
+                PipeFlowDirections(1) = -1
+                JctNumber = PipeObj(PipeIndex1).UpstreamJctLabel
             End If
         ElseIf (PipeObj(PipeIndex1).UpstreamJctLabel = JctAtEndList(0) And qj > 0) Then
             ' Flow enters at end 0 along the pipe's direction. That pipe starts the path with
