@@ -141,6 +141,10 @@ Friend Class GraphFormatSeries_Form
       currentColors.Add(G.btnLineColor.BackColor)
     Next
     frmPallete.ShowDialog()
+    frmPallete.Controls.Remove(pnlPalette)
+    pnlPalette.Visible = False
+    Panel19.Controls.Add(pnlPalette)
+    frmPallete.Dispose()
   End Sub
 
   Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOKPalette.Click
@@ -301,19 +305,18 @@ Friend Class GraphFormatSeries_Form
     If annotation Is Nothing Then Return
 
     If Not loading Then
-      ' Controls run in reverse row order, so the style index counts down from Count - 1 to 0 to
-      ' pair each row with its series position.
+      ' Controls run in reverse row order, so the row position counts down from Count - 1 to 0;
+      ' each style is looked up by the position of the row's own series in the chart.
       Dim positionInStyles As Integer = pnlLines.Controls.Count - 1
       For Each G As GraphFormat_UC In pnlLines.Controls
 
-        Dim style As GraphAnnotation.SeriesStyle = annotation.PreviouslyUsedStyleBySeriesIndex(positionInStyles)
+        Dim style As GraphAnnotation.SeriesStyle = annotation.PreviouslyUsedStyleBySeriesIndex(chart.Series.IndexOf(G.Series))
         style.Color = G.btnLineColor.BackColor
         style.Thickness = G.tbLineThick.Value
         style.DashStyle = CType(G.cmbLineStyle.RENVEVIAListSelectedValue(), DashStyle)
         style.Title = G.txtLegendText.Text
         style = Nothing
 
-        G.cmbLineStyle.SelectedIndex = cmbLineStyle.SelectedIndex
         positionInStyles -= 1
       Next
     End If
