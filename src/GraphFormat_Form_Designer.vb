@@ -32,19 +32,19 @@ Partial Class GraphFormat_Form
             Case tbHHeader.Name, ""
                 ' Font equality also compares style, and this test font is regular, so a bold or
                 ' italic font is reapplied on every call even when its size is unchanged.
-                If Not FORMGraphChild.GraphHeader.Font.Equals(New Font(FORMGraphChild.GraphHeader.Font.FontFamily, tbHHeader.Value)) Then
+                If Not FontMatches(FORMGraphChild.GraphHeader.Font, tbHHeader.Value) Then
                     FORMGraphChild.GraphSetFonts(Graph_UC.GraphAreaEnum.Header, New Font(FORMGraphChild.GraphHeader.Font.FontFamily, tbHHeader.Value, FORMGraphChild.GraphHeader.Font.Style))
                 End If
             Case tbHX.Name, ""
-                If Not FORMGraphChild.GraphAxisX.Title.Font.Equals(New Font(FORMGraphChild.GraphAxisX.Title.Font.FontFamily, tbHX.Value)) Then
+                If Not FontMatches(FORMGraphChild.GraphAxisX.Title.Font, tbHX.Value) Then
                     FORMGraphChild.GraphSetFonts(Graph_UC.GraphAreaEnum.XAxis, New Font(FORMGraphChild.GraphAxisX.Title.Font.FontFamily, tbHX.Value, FORMGraphChild.GraphAxisX.Title.Font.Style))
                 End If
             Case tbHY.Name, ""
-                If Not FORMGraphChild.GraphAxisY.Title.Font.Equals(New Font(FORMGraphChild.GraphAxisY.Title.Font.FontFamily, tbHY.Value)) Then
+                If Not FontMatches(FORMGraphChild.GraphAxisY.Title.Font, tbHY.Value) Then
                     FORMGraphChild.GraphSetFonts(Graph_UC.GraphAreaEnum.YAxis, New Font(FORMGraphChild.GraphAxisY.Title.Font.FontFamily, tbHY.Value, FORMGraphChild.GraphAxisY.Title.Font.Style))
                 End If
             Case tbHY2.Name, ""
-                If Not FORMGraphChild.GraphAxisY2.Title.Font.Equals(New Font(FORMGraphChild.GraphAxisY2.Title.Font.FontFamily, tbHY2.Value)) Then
+                If Not FontMatches(FORMGraphChild.GraphAxisY2.Title.Font, tbHY2.Value) Then
                     FORMGraphChild.GraphSetFonts(Graph_UC.GraphAreaEnum.YAxis2, New Font(FORMGraphChild.GraphAxisY2.Title.Font.FontFamily, tbHY2.Value, FORMGraphChild.GraphAxisY2.Title.Font.Style))
                 End If
             Case tbL.Name, ""
@@ -149,6 +149,12 @@ Partial Class GraphFormat_Form
         On Error Resume Next
     End Sub
 
+    Private Function FontMatches(current As Font, size As Integer) As Boolean
+        Using cmp As New Font(current.FontFamily, size)
+            Return current.Equals(cmp)
+        End Using
+    End Function
+
     ''' <summary>
     ''' All five font trackbars move by the same step. For example, moving from 10 to 12 adds 2 to
     ''' each, limited by SetValue.
@@ -184,8 +190,8 @@ Partial Class GraphFormat_Form
     End Sub
 
     ''' <summary>
-    ''' A value outside Minimum..Maximum is clamped to the nearest end. Only an in-range value calls
-    ''' UpdateGraph.
+    ''' A value outside Minimum..Maximum is clamped to the nearest end. UpdateGraph is then called
+    ''' in every case.
     ''' </summary>
     Sub SetValue(tb As AFTTrackBar, value As Integer)
         If value < tb.Minimum Then
@@ -194,8 +200,8 @@ Partial Class GraphFormat_Form
             tb.Value = tb.Maximum
         Else
             tb.Value = value
-            UpdateGraph(tb)
         End If
+        UpdateGraph(tb)
     End Sub
 
     Private Sub tbHHeader_Scroll(sender As Object, e As System.EventArgs)
