@@ -7,7 +7,7 @@ Partial Class GraphList_Form
         lst_Current.Nodes.Clear()
         lst_Current.ImageList = Graph.GraphIcons
 
-        Dim GroupsSorted As New SortedList(Of String, TreeNode)
+        Dim GroupsSorted As New SortedList(Of Tuple(Of Integer, String), TreeNode)
 
         'Add Groups
         For Each gg As CGraphGroup In Graph.CurrentGraphGroups.Values
@@ -22,10 +22,9 @@ Partial Class GraphList_Form
             newnode.ImageIndex = 12
             newnode.SelectedImageIndex = 12
             newnode.Tag = gg
-            ' The key joins Index and Name as text, so folders sort as strings, not by number.
-            ' Index 10 with name "B" gives "10B", which sorts before "2A". Two folders that give
-            ' the same joined key make Add throw.
-            GroupsSorted.Add(gg.Index & gg.Name, newnode)
+            ' The key pairs Index and Name, so folders sort by Index as a number, then by Name.
+            ' Two folders with the same Index and Name make Add throw.
+            GroupsSorted.Add(Tuple.Create(CInt(gg.Index), gg.Name), newnode)
         Next
 
         Dim GroupsHashtable As New Hashtable
@@ -42,6 +41,7 @@ Partial Class GraphList_Form
             newnode.ImageIndex = GS.GraphType
             newnode.SelectedImageIndex = GS.GraphType
 
+            RemoveHandler GS.PropertiesChanged, AddressOf PropsChanged
             AddHandler GS.PropertiesChanged, AddressOf PropsChanged
 
             Dim gnode As TreeNode
@@ -162,6 +162,7 @@ Partial Class GraphList_Form
                     ' The graph becomes the first child of the next folder.
                     ParentNode.NextNode.Nodes.Insert(0, SelectedNode)
                     lst_Current.SelectedNode = SelectedNode
+                    SetGroupsAndIndexes()
                 End If
             Else
                 SaveIndex = SelectedNode.Index
