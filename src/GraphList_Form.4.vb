@@ -75,10 +75,10 @@ Partial Friend Class GraphList_Form
                 graph.saveGraph(sErrorMessage)
             End If
         Catch ex As Exception
-
+            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         End Try
 
-        ' Cleanup runs even after a failure, because the Catch above swallows every exception.
+        ' Cleanup runs even after a failure, because the Catch above handles every exception.
         FormGraphTabber.TabbedView1.Controller.Close(FORMGraph.docTabMain)
         FormGraphTabber.SetTabStyles()
         GlobalDeclarations.FORMGraphData.Visible = True
@@ -101,6 +101,7 @@ Partial Friend Class GraphList_Form
 
         GraphProcessStart(True)
         Dim doc As BaseDocument = FormGraphTabber.AddNewGraph(Nothing, Nothing, True)
+        Dim canform As Cancel_Form = Nothing
         Try
 
             ' Export works on the first root folder whose group name is blank. If no such folder
@@ -113,7 +114,7 @@ Partial Friend Class GraphList_Form
             Next
 
 
-            Dim canform As Cancel_Form = New Cancel_Form
+            canform = New Cancel_Form
 
 
             Dim iNewX As Integer = 10
@@ -151,6 +152,9 @@ Partial Friend Class GraphList_Form
                     ' name. The .png and .txt of one graph share a base name, and existing files
                     ' are overwritten.
                     img2.Save(path & "\" & Prefix & " Graph " & node.Index & ".png")
+                    g.Dispose()
+                    img2.Dispose()
+                    img.Dispose()
                     id = Graphics.CopyGraphDataToStr(Nothing, Nothing, vbTab)
                 Else
                     FORMGraph.GRA_Data.ExportToImage(path & "\" & Prefix & " Graph " & node.Index & ".png", System.Drawing.Imaging.ImageFormat.Png)
@@ -161,10 +165,12 @@ Partial Friend Class GraphList_Form
                 canform.Visible = False
             Next node
             canform.Close()
-        Catch
+        Catch ex As Exception
+            If canform IsNot Nothing Then canform.Close()
+            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         End Try
 
-        ' Reached after any failure in the loop too, because the Catch is empty.
+        ' Reached after any failure in the loop too, because the Catch handles every exception.
         FormGraphTabber.TabbedView1.Controller.Close(FORMGraph.docTabMain)
         FormGraphTabber.SetTabStyles()
         GlobalDeclarations.FORMGraphData.Visible = True
@@ -414,7 +420,7 @@ Partial Friend Class GraphList_Form
                         ' This test is case-sensitive, unlike the upper-cased matching used for
                         ' the sort keys. Series whose tag contains "Efficiency" are moved to the
                         ' secondary Y axis.
-                        If myseriesList(key).Tag.ToString.Contains("Efficiency") Then CType(FORMGraph.GRA_Data.Series(FORMGraph.GRA_Data.Series.Count - 1).View, SwiftPlotSeriesView).AxisY = FORMGraph.GraphAxisY2AddSwift()
+                        If myseriesList(key).Tag IsNot Nothing AndAlso myseriesList(key).Tag.ToString.Contains("Efficiency") Then CType(FORMGraph.GRA_Data.Series(FORMGraph.GRA_Data.Series.Count - 1).View, SwiftPlotSeriesView).AxisY = FORMGraph.GraphAxisY2AddSwift()
                     Next
 
                 Else
@@ -469,6 +475,7 @@ Partial Friend Class GraphList_Form
 
             Catch ex As Exception
                 'Cancel Load of GraphSeries
+                FORMGraph.ErrorMessages.Add(ex.Message)
             Finally
                 Application.DoEvents()
                 FORMGraph.ShowErrorMessages()
