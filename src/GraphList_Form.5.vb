@@ -32,9 +32,9 @@ Partial Class GraphList_Form
                     For Each nd As TreeNode In node.Nodes
                         cnt += 1
 
-                        ' cnt starts at 1 and is raised first, so this shows "1 of 2", then "2 of
-                        ' 3", and so on.
-                        FORMMDI.displayStatus("Generating Graph..." & cnt - 1 & " of " & cnt & " - " & nd.Text)
+                        ' cnt starts at 1 and is raised first, so cnt - 1 is the position of the
+                        ' current child.
+                        FORMMDI.displayStatus("Generating Graph..." & cnt - 1 & " of " & node.Nodes.Count & " - " & nd.Text)
 
                         If firstgraph = True Then
                             firstgraph = False
@@ -53,6 +53,7 @@ Partial Class GraphList_Form
                         FORMGraphData.BuildGraph(nd.Text)
                     Next
                 Catch ex As Exception
+                    ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
                 End Try
 
                 'set the layout
@@ -62,7 +63,7 @@ Partial Class GraphList_Form
                 End Try
             End If
 
-            ' The empty Catches let this cleanup and GraphProcessEnd run even after a failed
+            ' The Catches let this cleanup and GraphProcessEnd run even after a failed
             ' build.
             FORMMDI.displayStatus("")
             'display graph data form
@@ -114,7 +115,7 @@ Partial Class GraphList_Form
                         Dim nd As TreeNode = node.Nodes(j)
                         cnt += 1
 
-                        FORMMDI.displayStatus("Generating Graph..." & cnt - 1 & " of " & cnt & " - " & nd.Text)
+                        FORMMDI.displayStatus("Generating Graph..." & cnt - 1 & " of " & node.Nodes.Count & " - " & nd.Text)
 
                         If firstgraph = True Then
                             firstgraph = False
@@ -145,8 +146,8 @@ Partial Class GraphList_Form
                         End If
 
 
-                        ' Each Tag must be a Graph_Cls. Any other object throws, the empty Catch
-                        ' stops the loop, and the graphs built so far stay loaded.
+                        ' Each Tag must be a Graph_Cls. Any other object throws, the Catch reports
+                        ' it and stops the loop, and the graphs built so far stay loaded.
                         FORMGraphData.DataGraphSet = New Graph_Cls(CType(nd.Tag, Graph_Cls))
 
                         FORMGraphData.GraphParamsLoad(FORMGraphData.DataGraphSet.GetProperties())
@@ -162,6 +163,7 @@ Partial Class GraphList_Form
                     ' one.
                     gr.MainGraphActive(gr.GraphTilerMainUC1.Graph)
                 Catch ex As Exception
+                    ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
                 End Try
 
                 Try
@@ -420,6 +422,9 @@ Partial Class GraphList_Form
         ComponentData.GuideSettings.AutoShowGraphGuide = prevAutoShowGuide   'this tells it so it will automatically start showing guides again for the graphs
 
     End Sub
+    <System.Runtime.InteropServices.DllImport("user32.dll")> Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+
     Private Sub GraphListUC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetFonts(Me)
 
@@ -429,7 +434,16 @@ Partial Class GraphList_Form
         'graph list icon
         Dim bmp_Graph As New Bitmap(FORMMenus.tb_GR_FormatDetail.Image)
         ' The icon is made from an HICON taken from the toolbar image copy.
-        Me.Icon = Icon.FromHandle(bmp_Graph.GetHicon)
+        Dim hIcon As IntPtr = bmp_Graph.GetHicon
+        Using tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
+            Me.Icon = CType(tmpIcon.Clone(), System.Drawing.Icon)
+        End Using
+        Try
+            DestroyIcon(hIcon)
+        Catch
+            ' No user32 under Mono: the handle stays, as it did before.
+        End Try
+        bmp_Graph.Dispose()
 
         'reload the graph list
         Try
@@ -507,6 +521,7 @@ Partial Class GraphList_Form
             End With
             ' An empty string means the dialog was cancelled.
             If DR <> System.Windows.Forms.DialogResult.OK Then
+                General_Textbox_Form.Dispose()
                 Return ""
             End If
 
@@ -514,6 +529,7 @@ Partial Class GraphList_Form
             newName = CType(General_Textbox_Form.TXT_Name.Text.Trim, String)
 
             General_Textbox_Form.Close()
+            General_Textbox_Form.Dispose()
         Else
             newName = suggestname
         End If
