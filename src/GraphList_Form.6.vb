@@ -88,6 +88,8 @@ Partial Friend Class GraphList_Form
                 graph.Format.ApplyProperties(FORMGraph, True)
                 FORMGraph.AddPFARecords(True)
             Catch ex As Exception
+                FORMGraph.GraphExists = False
+                FORMGraph.ErrorMessages.Add(ex.Message)
             Finally
                 Application.DoEvents()
                 FORMGraph.ShowErrorMessages()
@@ -649,19 +651,22 @@ Partial Friend Class GraphList_Form
         ' In this style the suffix is always Firebrick.
         If bgcolor.Equals(GraphHighlightcolor) Or bgcolor.Equals(GraphHighlightcolorEdit) Or bgcolor.Equals(Color.Green) Then
             'set the background white:
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.Node.Bounds.Left, e.Node.Bounds.Top, NodeText.Width, e.Bounds.Height)
+            e.Graphics.FillRectangle(Brushes.White, e.Node.Bounds.Left, e.Node.Bounds.Top, NodeText.Width, e.Bounds.Height)
             'back fill it with the rectangle width
-            Dim pen As New Pen(bgcolor, 2)
-            ' TreeNode.Bounds covers only the label, so the outline starts 19 pixels further left
-            ' to enclose more than the text.
-            e.Graphics.DrawRectangle(pen, e.Node.Bounds.Left - 19, e.Node.Bounds.Top + 1, NodeText.Width + 19, e.Bounds.Height - 2)
-            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, New SolidBrush(Color.Black), e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
-            If titlepadding <> "" Then e.Graphics.DrawString(titlepadding, lst_Current.Font, New SolidBrush(Color.Firebrick), e.Node.Bounds.Left + NodeTextnoPadding.Width, e.Node.Bounds.Top + 2)
+            Using pen As New Pen(bgcolor, 2)
+                ' TreeNode.Bounds covers only the label, so the outline starts 19 pixels further left
+                ' to enclose more than the text.
+                e.Graphics.DrawRectangle(pen, e.Node.Bounds.Left - 19, e.Node.Bounds.Top + 1, NodeText.Width + 19, e.Bounds.Height - 2)
+            End Using
+            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, Brushes.Black, e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
+            If titlepadding <> "" Then e.Graphics.DrawString(titlepadding, lst_Current.Font, Brushes.Firebrick, e.Node.Bounds.Left + NodeTextnoPadding.Width, e.Node.Bounds.Top + 2)
         Else
-            e.Graphics.FillRectangle(New SolidBrush(bgcolor), e.Node.Bounds.Left, e.Node.Bounds.Top, NodeText.Width, e.Bounds.Height)
-            'Draw the label.
-            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, New SolidBrush(txtcolor), e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
-            If titlepadding <> "" Then e.Graphics.DrawString(titlepadding, lst_Current.Font, New SolidBrush(titlepaddingColor), e.Node.Bounds.Left + NodeTextnoPadding.Width, e.Node.Bounds.Top + 2)
+            Using bgBrush As New SolidBrush(bgcolor), txtBrush As New SolidBrush(txtcolor), paddingBrush As New SolidBrush(titlepaddingColor)
+                e.Graphics.FillRectangle(bgBrush, e.Node.Bounds.Left, e.Node.Bounds.Top, NodeText.Width, e.Bounds.Height)
+                'Draw the label.
+                e.Graphics.DrawString(e.Node.Text, lst_Current.Font, txtBrush, e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
+                If titlepadding <> "" Then e.Graphics.DrawString(titlepadding, lst_Current.Font, paddingBrush, e.Node.Bounds.Left + NodeTextnoPadding.Width, e.Node.Bounds.Top + 2)
+            End Using
         End If
 
     End Sub
