@@ -143,8 +143,8 @@ Friend Class GraphTabber_Form
             FORMGraphFormatting.reInit()
         End If
         ' The stacked state is cleared first and set again below only for stacked graphs.
-        FORMGraphData.lbl_Stacked.Visible = False
-        FORMGraphFormatting.lblStacked.Tag = False
+        If FORMGraphData IsNot Nothing Then FORMGraphData.lbl_Stacked.Visible = False
+        If FORMGraphFormatting IsNot Nothing Then FORMGraphFormatting.lblStacked.Tag = False
         Dim grs As List(Of Graph_UC) = gf.GetGraphs
         ' A graph counts as stacked when it has a second graph with a name. In that case the data
         ' panel is disabled and the stacked label shown, with the same flag kept in
@@ -154,7 +154,7 @@ Friend Class GraphTabber_Form
                 If FORMGraphData IsNot Nothing Then
                     FORMGraphData.Enabled = False
                     FORMGraphData.lbl_Stacked.Visible = True
-                    FORMGraphFormatting.lblStacked.Tag = True
+                    If FORMGraphFormatting IsNot Nothing Then FORMGraphFormatting.lblStacked.Tag = True
                 End If
             Else
                 If FORMGraphData IsNot Nothing Then
@@ -168,8 +168,8 @@ Friend Class GraphTabber_Form
 
         End If
 
-        FORMGraphData.ResizeMe()
-        FORMGraphFormatting.ResizeMe()
+        If FORMGraphData IsNot Nothing Then FORMGraphData.ResizeMe()
+        If FORMGraphFormatting IsNot Nothing Then FORMGraphFormatting.ResizeMe()
         Dim tn As TreeNode = Nothing
         If FORMMDI.GraphList IsNot Nothing Then
             ' Selects the group's node in the graph list, or the graph's own node when there is no
@@ -189,9 +189,9 @@ Friend Class GraphTabber_Form
 
     End Sub
     Private Sub TabbedView1_ControlReleasing(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.Docking2010.Views.ControlReleasingEventArgs) Handles TabbedView1.ControlReleasing
-        ' Stops the view from disposing the tiler control when its document is released.
+        ' Lets the view dispose the tiler control when its document is released.
         ' DocumentClosing has already taken the main graph out for reuse.
-        e.DisposeControl = False
+        e.DisposeControl = True
     End Sub
     Private Sub TabbedView1_CustomHeaderButtonClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.Docking2010.Views.CustomHeaderButtonEventArgs) Handles TabbedView1.CustomHeaderButtonClick
         ' Buttons are told apart by caption, so the captions set in GraphTabber_Load must match
@@ -524,7 +524,7 @@ Friend Class GraphTabber_Form
                 ' Compares main graph names only, docked tabs before floating ones. An exception
                 ' returns False.
                 If CType(doc.Control, GraphTiler_UC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then Return True
-                If CType(TabbedView1.ActiveDocument.Control, GraphTiler_UC).GraphGroup Is Nothing Then
+                If CType(doc.Control, GraphTiler_UC).GraphGroup Is Nothing Then
                 Else
 
                 End If
@@ -535,7 +535,7 @@ Friend Class GraphTabber_Form
         Try
             For Each doc As DevExpress.XtraBars.Docking2010.Views.Tabbed.Document In TabbedView1.FloatDocuments
                 If CType(doc.Control, GraphTiler_UC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then Return True
-                If CType(TabbedView1.ActiveDocument.Control, GraphTiler_UC).GraphGroup Is Nothing Then
+                If CType(doc.Control, GraphTiler_UC).GraphGroup Is Nothing Then
                 Else
 
                 End If
