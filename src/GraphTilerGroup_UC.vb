@@ -173,13 +173,14 @@ Friend Class GraphTilerGroup_UC
                     gr.GRA_Data.Padding.Right = 20
                     gr.GRA_Data.Padding.Left = 20
 
-                    ' These are read from the Fill chart and then applied to stacked charts later
-                    ' in this loop. So a stacked chart that comes before the Fill chart in
-                    ' Controls gets whatever values are held at that point.
-                    axisMax = gr.GraphAxisX.WholeRange.MaxValue
-                    axisMin = gr.GraphAxisX.WholeRange.MinValue
-                    axisVisMax = gr.GraphAxisX.VisualRange.MaxValue
-                    axisVisMin = gr.GraphAxisX.VisualRange.MinValue
+                    ' These are read when the Fill chart is reached (the X ranges from the focused
+                    ' chart) and then applied to stacked charts later in this loop. So a stacked
+                    ' chart that comes before the Fill chart in Controls gets whatever values are
+                    ' held at that point.
+                    axisMax = FormatGraph.GraphAxisX.WholeRange.MaxValue
+                    axisMin = FormatGraph.GraphAxisX.WholeRange.MinValue
+                    axisVisMax = FormatGraph.GraphAxisX.VisualRange.MaxValue
+                    axisVisMin = FormatGraph.GraphAxisX.VisualRange.MinValue
                     gridSpace = gr.GraphAxisX.NumericScaleOptions.GridSpacing
                     minorCount = FormatGraph.GraphAxisX.MinorCount
                     TitleFont = FormatGraph.GraphAxisY.Title.Font
@@ -204,7 +205,7 @@ Friend Class GraphTilerGroup_UC
                         gr.GRA_Data.Padding.Top = 0
                     End If
                     gr.GRA_Data.Padding.Bottom = 0
-                    ' Stacked charts hide their own X axis and take the Fill chart's X range, so
+                    ' Stacked charts hide their own X axis and take the focused chart's X range, so
                     ' all of them share one scale.
                     gr.GraphAxisX.Visibility = DevExpress.Utils.DefaultBoolean.False
                     gr.GraphAxisX.WholeRange.MaxValue = axisMax
