@@ -845,7 +845,7 @@ CONTINUE_TIME_STEP:
         End If
 
         ' Adds the seconds spent building rows to the total since SetupGraph.
-        TimeTransferringToGraph = TimeTransferringToGraph + DateAndTime.Timer - MasterClock
+        TimeBuildingArray = TimeBuildingArray + DateAndTime.Timer - MasterClock
         LoadChart(XData, YData, FirstPlot, SegmentPool, ScenarioIndex)
 
         ' Finds the first row whose column 0 holds -1, which is the first second-axis row. The
@@ -1319,6 +1319,9 @@ CONTINUE_TIME_STEP:
                         'two unknown flowpaths
                         For BFlowPathIndex = 1 To NumProfilePlots
                             tempPlot = ProfileFlowPathIndexForPlot(BFlowPathIndex)
+                            If tempPlot < 0 Then
+                                Continue For
+                            End If
                             If tempPlot <> tempPlotFlowPathIndex And ProfileFlowPaths(tempPlot).FlowPathLengthFeetOffSet < 0 Then
                                 If .PipeIndexCommon = ProfileFlowPaths(tempPlot).PipeIndexCommon Then
                                     ThereAreUnknowns = True
@@ -1349,6 +1352,9 @@ CONTINUE_TIME_STEP:
                         'set every other flowpath that connects to
                         For BFlowPathIndex = 1 To NumProfilePlots
                             tempPlot = ProfileFlowPathIndexForPlot(BFlowPathIndex)
+                            If tempPlot < 0 Then
+                                Continue For
+                            End If
                             If tempPlot <> tempPlotFlowPathIndex And ProfileFlowPaths(tempPlot).FlowPathLengthFeetOffSet < 0 Then
                                 If .PipeIndexCommon = ProfileFlowPaths(tempPlot).PipeIndexCommon Then
                                     If MaxPathLength > 0 Then
@@ -1529,7 +1535,7 @@ CONTINUE_TIME_STEP:
                             MinGradelineValue = CommonNumbers.Interpolate_Y(tempXsinglevar, axPointMinVals.Item(TimeStep).Item(0), axPointMinVals.Item(TimeStep).Item(1), AxPointMaxVals.Item(TimeStep).Item(0), AxPointMaxVals.Item(TimeStep).Item(1))
                             NullTime = True
                         Else
-                            If AxPointPartitionIndex.Item(TimeStep) < PipeSegToTransOutAxialPts.Item(TimeStep) Then
+                            If AxPointPartitionIndex.Item(TimeStep) < PipeSegToTransOutAxialPts.Item(TimeStep) - 1 Then
                                 'check next partition
                                 AxPointMaxVals.Item(TimeStep).Remove(AxPointMaxVals.Item(TimeStep).Item(0))
                                 axPointMinVals.Item(TimeStep).Remove(axPointMinVals.Item(TimeStep).Item(0))
