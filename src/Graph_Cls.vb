@@ -289,7 +289,7 @@ Friend Class Graph_Cls
             Catch
             End Try
             Try
-                If Val1.Length >= 29 Then Me.SearchMethod = CBool(Val1(28))
+                If Val1.Length >= 29 Then Me.SearchMethod = CInt(Val1(28))
             Catch
             End Try
             Try
@@ -1002,7 +1002,7 @@ Friend Class Graph_Cls
                 Catch
                 End Try
             Case "TAB_EGLProfile".ToUpper
-                GraphType = GraphData_Form.formusageEnum.formusageGraphProfile
+                GraphType = GraphData_Form.formusageEnum.formusageGraphGradeline
                 Try
                     Me.XUnits = GetConvertString(hshTable("CMB_XUnits_Gradeline"))
                 Catch
