@@ -80,10 +80,10 @@ Partial Friend Class Graph_UC
                                 ' values.
                                 lval = CLng(ds.Points(ds.Points.Count - 1).NumericalArgument)
                                 If lval > diagramMinx Then diagramMinx = lval
-                                If lval < diagramMaxx Then diagramMaxx = stootip
+                                If lval < diagramMaxx Then diagramMaxx = lval
                                 lval = CLng(ds.Points(ds.Points.Count - 1).Values(0))
                                 If lval > diagramMiny Then diagramMiny = lval
-                                If lval < diagramMaxy Then diagramMaxy = stootip
+                                If lval < diagramMaxy Then diagramMaxy = lval
                             End If
                         End If
                     Catch ex As Exception
@@ -135,8 +135,8 @@ Partial Friend Class Graph_UC
                         numserieswithdata += 1
                         jcount = 0
                         lstData.Nodes.Add(scurrentdata)
+                        icount += 1
                     End If
-                    icount += 1
                 Next
             End If
             ' When no node matches, the tree is left without a restored selection.
