@@ -600,11 +600,11 @@ Partial Class Graph_UC
                     ElseIf ratio < 5 Then
                         maxChartValue = 4 * maxPowerMaxVal
                     ElseIf ratio < 6 Then
-                        maxChartValue = 6 * maxPowerMaxVal
+                        maxChartValue = 5 * maxPowerMaxVal
                     ElseIf ratio < 8 Then
-                        maxChartValue = 8 * maxPowerMaxVal
+                        maxChartValue = 6 * maxPowerMaxVal
                     Else
-                        maxChartValue = 10 * maxPowerMaxVal
+                        maxChartValue = 8 * maxPowerMaxVal
                     End If
 
                     If NearRealNumbers(minChartValue - maxChartValue, 2 * maxPowerMaxVal, ratioW) Then
