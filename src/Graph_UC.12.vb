@@ -435,6 +435,7 @@ Partial Class Graph_UC
             Height = bm.Height + Height
             If Width < bm.Width Then Width = bm.Width
         Next
+        If images.Count > 1 Then Height += images.Count - 1
 
 
         ' copy these images into the larger image.
@@ -450,6 +451,9 @@ Partial Class Graph_UC
             g.DrawImage(bm, 0, CurHeight)
             CurHeight = bm.Height + CurHeight + 1
         Next
+
+        sldBrush.Dispose()
+        g.Dispose()
 
 
         Return MergedImage
@@ -782,9 +786,9 @@ Partial Class Graph_UC
                 End If
             End If
 
-            ' Leaves a 4 px coloured frame. Example: a 200x100 clip gets a white 192x92 area at
+            ' Leaves a 4 px coloured frame. Example: a 200x100 panel gets a white 192x92 area at
             ' (4,4).
-            e.Graphics.FillRectangle(Brushes.White, 4, 4, e.ClipRectangle.Width - 8, e.ClipRectangle.Height - 8)
+            e.Graphics.FillRectangle(Brushes.White, 4, 4, pnlMultiGraph.ClientRectangle.Width - 8, pnlMultiGraph.ClientRectangle.Height - 8)
 
         Else
             e.Graphics.FillRectangle(Brushes.White, e.ClipRectangle)
