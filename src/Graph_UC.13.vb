@@ -9,15 +9,15 @@ Partial Class Graph_UC
     ''' 50, the copy sits 6 right and 1.5 down.
     ''' </summary>
     Private Sub tb_gr_AnnotationDuplicate_Click(sender As Object, e As EventArgs)
-        If TypeOf currentGraphObject Is TextAnnotation Then
+        If TypeOf currentGraphObject Is TextAnnotation AndAlso TypeOf CType(currentGraphObject, TextAnnotation).AnchorPoint Is PaneAnchorPoint Then
             Dim tmpAnnot As TextAnnotation = currentGraphObject
             Dim tmpAnnotDup As TextAnnotation
 
             tmpAnnotDup = tmpAnnot.Clone
             GRA_Data.AnnotationRepository.Add(tmpAnnotDup)
 
-            ' Both casts assume the original is anchored to a pane by axis values. Any other
-            ' anchor type throws here, and nothing in this handler catches it.
+            ' Both casts assume the original is anchored to a pane by axis values. Other anchor
+            ' types are excluded by the check above.
             Dim ViewXVal As Double = CType(CType(tmpAnnot.AnchorPoint, PaneAnchorPoint).AxisXCoordinate, AxisCoordinate).AxisValue
             Dim ViewYVal As Double = CType(CType(tmpAnnot.AnchorPoint, PaneAnchorPoint).AxisYCoordinate, AxisCoordinate).AxisValue
 
@@ -115,9 +115,9 @@ Partial Class Graph_UC
                 GraphAxisY.VisualRange.MinValue = SeriesPoint.Values(0) - YVisualRange / 2
                 GraphAxisY.VisualRange.MaxValue = SeriesPoint.Values(0) + YVisualRange / 2
             End If
-            ' Picks one of four connector angles from the point's argument against half the
-            ' visible X span, and its value against the vertical centre of the visible Y range.
-            If SeriesPoint.NumericalArgument < XVisualRange / 2 Then
+            ' Picks one of four connector angles from the point's argument against the horizontal
+            ' centre of the visible X range, and its value against the vertical centre of the visible Y range.
+            If SeriesPoint.NumericalArgument < GraphAxisX.VisualRange.MaxValue - XVisualRange / 2 Then
                 'Angolo interno a sx
                 If (SeriesPoint.Values(0) < GraphAxisY.VisualRange.MaxValue - YVisualRange / 2) Then
                     tmpRel.Angle = 35
