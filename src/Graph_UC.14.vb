@@ -148,10 +148,10 @@ Partial Friend Class Graph_UC
             Dim xrange As Double = CType(GraphAxisX.VisualRange.MaxValue - GraphAxisX.VisualRange.MinValue, Double)
             Dim yrange As Double = CType(GraphAxisY.VisualRange.MaxValue - GraphAxisY.VisualRange.MinValue, Double)
 
-            ' The X test compares the argument with half the visible X span, while the Y test
+            ' The X test compares the argument with the middle of the visible X range, and the Y test
             ' compares the value with the middle of the visible Y range. The four outcomes set the
             ' connector angle to 35, 325, 145 or 215 degrees.
-            If Datapt.NumericalArgument < (xrange / 2.0) Then
+            If Datapt.NumericalArgument < (GraphAxisX.VisualRange.MaxValue - (xrange / 2.0)) Then
                 If Datapt.Values(0) < (GraphAxisY.VisualRange.MaxValue - (yrange / 2.0)) Then
                     position.Angle = 35
                 Else
@@ -328,7 +328,7 @@ Partial Friend Class Graph_UC
 
             ' The guide opens at the right edge of docGraphTiler, converted to screen coordinates
             ' because the form uses a manual start position.
-            Dim point As Point = docGraphTiler.PointToScreen(New System.Drawing.Point(docGraphTiler.Width, docGraphTiler.Top))
+            Dim point As Point = docGraphTiler.PointToScreen(New System.Drawing.Point(docGraphTiler.Width, 0))
             FormGraphGuide.ShowAndAnimate(point)
 
             FormGraphGuide.loading = False
@@ -441,7 +441,7 @@ Partial Friend Class Graph_UC
     Public Sub LoadTimeUnits()
         ' The unit buttons are built only once. The count guard stops items and click handlers
         ' from being added again on later popups.
-        If tb_gr_timeUnits.Links.Count = 0 Then
+        If tb_gr_timeUnits.ItemLinks.Count = 0 Then
             For Each Unit As AFTListItem In FORMGraphData.cmb_ProfileAnimationTimeUnits.Items
                 Dim tb As New BarButtonItem
                 tb.Caption = Unit.Name
