@@ -146,7 +146,7 @@ Partial Class Graph_UC
 
     Private Sub tb_gr_GenerationDetails_Click(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles tb_gr_GenerationDetails.ItemClick
         Dim frm As New General_Info_Form
-        Dim strarr() As String = GenerationDetails.split(vbCrLf)
+        Dim strarr() As String = GenerationDetails.Split(New String() {vbCrLf, vbCr, vbLf}, StringSplitOptions.None)
         frm.Text = "Graph Data Generation Details"
         frm.BTN_Help.Visible = False
         frm.ShowDataWithArray(0, 0, strarr, strarr.Length - 1)
@@ -163,7 +163,10 @@ Partial Class Graph_UC
         If GraphGraphset.GraphType = GraphData_Form.formusageEnum.SimpleGraph Then
             ' The counter restarts when series 0 is drawn. The alternating colours depend on
             ' series being drawn in order and grouped by scenario.
-            If e.Series Is GRA_Data.Series(0) Then CurrentScenarioIndex = 0
+            If e.Series Is GRA_Data.Series(0) Then
+                CurrentScenarioIndex = 0
+                CurrentScenario = ""
+            End If
             If e.Series.Tag Is Nothing Then Return
             Dim TagConts As String = e.Series.Tag.ToString
             If TagConts.Contains(" - ") Then
@@ -364,12 +367,12 @@ Partial Class Graph_UC
     ''' </summary>
     Private Sub ControlBottomLine_Paint(sender As Object, e As PaintEventArgs) Handles chkShowCheckBoxes.Paint, chkShowLegend.Paint, pnlFontSizeLegend.Paint, pnlFontSizeTextScale.Paint, chkShowTime.Paint
         Dim cntl As Control = DirectCast(sender, Control)
-        e.Graphics.DrawLine(Pens.LightGray, e.ClipRectangle.Left, e.ClipRectangle.Bottom - 1, e.ClipRectangle.Right, e.ClipRectangle.Bottom - 1)
+        e.Graphics.DrawLine(Pens.LightGray, cntl.ClientRectangle.Left, cntl.ClientRectangle.Bottom - 1, cntl.ClientRectangle.Right, cntl.ClientRectangle.Bottom - 1)
     End Sub
 
     Private Sub ControlTopLine_Paint(sender As Object, e As PaintEventArgs) Handles btnResetDefaultsLegend.Paint, btnLegendOrientation.Paint, btnResetDefaultsText.Paint, pnlFontSizeTextScale.Paint, btnResetDefaultTime.Paint, chkShowScenarioPath.Paint, chkHiLiteScenarioPath.Paint
         Dim cntl As Control = DirectCast(sender, Control)
-        e.Graphics.DrawLine(Pens.LightGray, e.ClipRectangle.Left, e.ClipRectangle.Top, e.ClipRectangle.Right, e.ClipRectangle.Top)
+        e.Graphics.DrawLine(Pens.LightGray, cntl.ClientRectangle.Left, cntl.ClientRectangle.Top, cntl.ClientRectangle.Right, cntl.ClientRectangle.Top)
     End Sub
 
     Private Sub chkShowTime_CheckedChanged(sender As Object, e As EventArgs) Handles tb_gr_TimeShow.ItemClick, chkShowTime.CheckedChanged
