@@ -305,16 +305,16 @@ Partial Friend Class Graph_UC
                     Dim tries As Integer = 0
                     Do Until added = True
                         If usedXLocations.ContainsKey(item.XValue) Then
-                            item.XValue = item.XValue + 0.00001
+                            item.XValue = item.XValue + Math.Max(0.00001, Math.Abs(item.XValue) * 0.000001)
                         Else
                             usedXLocations.Add(item.XValue, item)
                             added = True
                         End If
                         tries += 1
-                        ' After ten attempts for one label, Exit For leaves the whole scan, so
-                        ' that label and every later label get no line or marker.
+                        ' After ten attempts for one label, Exit Do gives up on that label only,
+                        ' so it gets no line or marker and the scan moves on to the next label.
                         If tries > 9 Then
-                            Exit For
+                            Exit Do
                         End If
                     Loop
                 End If
