@@ -245,15 +245,21 @@ Partial Class Graph_UC
                                     If hitinf.HitObject.name = "temp" Then
                                     Else
                                         Dim aForm As New GraphAnnotation_Form
-                                        aForm.CurrentLabel = DirectCast(hitinf.HitObject, TextAnnotation)
-                                        ' Runtime moving is off while the edit dialog is open and
-                                        ' is always set back to True afterwards.
-                                        aForm.CurrentLabel.RuntimeMoving = False
-                                        aForm.ShowDialog()
-                                        aForm.CurrentLabel.RuntimeMoving = True
+                                        Try
+                                            aForm.CurrentLabel = DirectCast(hitinf.HitObject, TextAnnotation)
+                                            ' Runtime moving is off while the edit dialog is open and
+                                            ' is always set back to True afterwards.
+                                            aForm.CurrentLabel.RuntimeMoving = False
+                                            aForm.ShowDialog()
+                                            aForm.CurrentLabel.RuntimeMoving = True
+                                        Finally
+                                            aForm.Dispose()
+                                        End Try
                                     End If
                                 Catch ex As Exception
-
+                                    Dim failedLabel As TextAnnotation = TryCast(hitinf.HitObject, TextAnnotation)
+                                    If failedLabel IsNot Nothing Then failedLabel.RuntimeMoving = True
+                                    MessageBox.Show(ex.Message)
                                 End Try
                             Case ChartHitTest.Legend
                             Case Else
@@ -562,11 +568,15 @@ Partial Class Graph_UC
                     End If
                 Loop
                 selectionRectangle = New RectangleF(selectionRectangle.Left, selectionRectangle.Top, _
-                                                          selectionRectangle.Width, CSng(y))
+                                                          selectionRectangle.Width, CSng(y) - selectionRectangle.Top)
             End If
             ' Draw the selection rectangle.
-            g.FillRectangle(New SolidBrush(selectionRectColor), selectionRectangle)
-            g.DrawRectangle(New Pen(selectionRectBorderColor), selectionRectangle.X, selectionRectangle.Y, selectionRectangle.Width, selectionRectangle.Height)
+            Using selBrush As New SolidBrush(selectionRectColor)
+                g.FillRectangle(selBrush, selectionRectangle)
+            End Using
+            Using selPen As New Pen(selectionRectBorderColor)
+                g.DrawRectangle(selPen, selectionRectangle.X, selectionRectangle.Y, selectionRectangle.Width, selectionRectangle.Height)
+            End Using
         End If
     End Sub
 
