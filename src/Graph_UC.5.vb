@@ -147,7 +147,7 @@ Partial Friend Class Graph_UC
                 Dim selectedNode As TreeNode = FORMMDI.GraphList.lst_Current.SelectedNode
                 ' A top-level node holds a CGraphGroup in its Tag. That group's stored format is
                 ' refreshed from this control.
-                If selectedNode.Level = 0 Then
+                If selectedNode IsNot Nothing AndAlso selectedNode.Level = 0 Then
                     Dim graphgroup As CGraphGroup = selectedNode.Tag
                     graphgroup.Format.SetProperties(Me)
                 End If
@@ -271,6 +271,7 @@ Partial Friend Class Graph_UC
                 End If
                 FormToShow.SetSeries(GRA_Data, Nothing)
                 FormToShow.ShowDialog()
+                FormToShow.Dispose()
                 ' This refreshes the formatting form after the dialog closes, so it reflects any
                 ' edits to the series.
                 If FORMGraphFormatting.Visible Then FORMGraphFormatting.reInit()
@@ -310,13 +311,13 @@ Partial Friend Class Graph_UC
                 chkAutoScale.Tag = "Y"
                 chkAutoScale.Checked = GraphGraphset.Format.AutoScaleY
                 AutoScaleY = GraphGraphset.Format.AutoScaleY
+                chkAutoScale_CheckedChanged(Nothing, Nothing)
                 If GraphGraphset.GraphType = GraphData_Form.formusageEnum.formusagePFA Or True Then
                     chkLogarithmic.Visible = True
                     lblLogarithmic.Visible = True
                 Else
                     chkLogarithmic.Visible = False
                     lblLogarithmic.Visible = False
-                    chkAutoScale_CheckedChanged(Nothing, Nothing)
                 End If
 
             Case GraphAreaEnum.YAxis2
