@@ -84,7 +84,7 @@ Partial Friend Class Graph_UC
         End If
 
         'put the annotation on the graph
-        If pt.NumericalArgument < (AxisdeltaX / 2) Then
+        If pt.NumericalArgument < GraphAxisX.VisualRange.MaxValue - (AxisdeltaX / 2) Then
             'there is not enough room on the left
             If pt.Values(0) < GraphAxisY.VisualRange.MaxValue - (AxisdeltaY / 2) Then
                 ' Points below the vertical middle get 35 or 145, points above get 325 or 215.
