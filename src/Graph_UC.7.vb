@@ -75,14 +75,13 @@ Partial Friend Class Graph_UC
                             sf.Alignment = StringAlignment.Center
                             sf.LineAlignment = StringAlignment.Center
 
-                            Dim myPen As Pen = New Pen(textcolor)
-                            Dim myBrush As SolidBrush = New SolidBrush(textcolor)
+                            Using myPen As Pen = New Pen(textcolor), myBrush As SolidBrush = New SolidBrush(textcolor)
 
                             Dim axisVal As Double
 
                             ' With the mouse left or right of the pane, the shared crosshair is
-                            ' cleared on every other Graph_UC in the same parent, and each is
-                            ' repainted so the cleared state shows.
+                            ' cleared on every other Graph_UC in the same parent, and each whose
+                            ' state changes is repainted so the cleared state shows.
                             If p.X < PaneRect.Left Or p.X > PaneRect.Right Or d.AxisX Is Nothing Then
                                 'mouse outside the pane: clear the crosshair on the other graphs
                                 If Me.Parent.Controls.Count > 1 Then
@@ -91,9 +90,10 @@ Partial Friend Class Graph_UC
                                             If ctl Is Me Then
 
                                             Else
+                                                Dim wasShown As Boolean = CType(ctl, Graph_UC).ShowCrosshairOther OrElse CType(ctl, Graph_UC).ShowCrosshairOtherValue <> 0
                                                 CType(ctl, Graph_UC).ShowCrosshairOther = False
                                                 CType(ctl, Graph_UC).ShowCrosshairOtherValue = 0
-                                                CType(ctl, Graph_UC).GRA_Data.Invalidate()
+                                                If wasShown Then CType(ctl, Graph_UC).GRA_Data.Invalidate()
                                             End If
                                         End If
                                     Next
@@ -158,6 +158,7 @@ Partial Friend Class Graph_UC
                                 Catch ex As Exception
                                 End Try
                             End If
+                            End Using
 
                         End If
 
@@ -224,8 +225,7 @@ Partial Friend Class Graph_UC
                 sf.Alignment = StringAlignment.Center
                 sf.LineAlignment = StringAlignment.Center
 
-                Dim myPen As Pen = New Pen(textcolor)
-                Dim myBrush As SolidBrush = New SolidBrush(textcolor)
+                Using myPen As Pen = New Pen(textcolor), myBrush As SolidBrush = New SolidBrush(textcolor)
 
                 Dim timeValue As Double = ShowTimeValue
                 Dim sx As Double = timeValue
@@ -247,12 +247,17 @@ Partial Friend Class Graph_UC
                         e.Graphics.DrawString(StringToDisplay, Me.Font, Brushes.White, New Point(p.X - (rect0.Width / 2) + pad, PaneRect.Top + PaneRect.Height + 7 + pad))
                     Else
                         If labelpre = ">" Then
-                            e.Graphics.DrawString(StringToDisplay, New Font(Me.Font.FontFamily.Name, 8, FontStyle.Bold), myBrush, New Point(p.X + pad, PaneRect.Top + PaneRect.Height - rect0.Height - 1 + pad))
+                            Using boldFont As New Font(Me.Font.FontFamily.Name, 8, FontStyle.Bold)
+                                e.Graphics.DrawString(StringToDisplay, boldFont, myBrush, New Point(p.X + pad, PaneRect.Top + PaneRect.Height - rect0.Height - 1 + pad))
+                            End Using
                         Else
-                            e.Graphics.DrawString(StringToDisplay, New Font(Me.Font.FontFamily.Name, 8, FontStyle.Bold), myBrush, New Point(p.X - rect0.Width + pad, PaneRect.Top + PaneRect.Height - rect0.Height + 1 + pad))
+                            Using boldFont As New Font(Me.Font.FontFamily.Name, 8, FontStyle.Bold)
+                                e.Graphics.DrawString(StringToDisplay, boldFont, myBrush, New Point(p.X - rect0.Width + pad, PaneRect.Top + PaneRect.Height - rect0.Height + 1 + pad))
+                            End Using
                         End If
                     End If
                 End If
+                End Using
             End If
 
         Catch
@@ -265,7 +270,7 @@ Partial Friend Class Graph_UC
 
             If tb_Gr_ShowJctOverlay.Checked = True Then
 
-                Dim labelFont As New Font(Me.Font.FontFamily.Name, 8)
+                Using labelFont As New Font(Me.Font.FontFamily.Name, 8)
                 For Each sPoint As SeriesPoint In Jseries.Points
                     Dim dxDiag As DevExpress.XtraCharts.SwiftPlotDiagram = CType(GRA_Data.Diagram, DevExpress.XtraCharts.SwiftPlotDiagram)
                     Dim p As PointF = CType(CType(GRA_Data.Diagram, DevExpress.XtraCharts.SwiftPlotDiagram).DiagramToPoint(sPoint.Argument, sPoint.Values(0)).Point(), PointF)
@@ -324,6 +329,7 @@ Partial Friend Class Graph_UC
                     End If
 
                 Next
+                End Using
             End If
         Catch ex As Exception
         End Try
@@ -336,7 +342,7 @@ Partial Friend Class Graph_UC
             If GraphGraphset.GraphType = GraphData_Form.formusageEnum.formusagePFA Then
                 If ComponentData.ScenarioMgr.ActiveScenario.ScenarioTypeFlag = i_ScenarioType.ACAScenario Then
                 Else
-                    Dim labelFont As New Font(Me.Font.FontFamily.Name, 8)
+                    Using labelFont As New Font(Me.Font.FontFamily.Name, 8)
                     For Each sp7 As SeriesAndPointIndex In PFARecords
 
                         Dim dxDiag As DevExpress.XtraCharts.SwiftPlotDiagram = CType(GRA_Data.Diagram, DevExpress.XtraCharts.SwiftPlotDiagram)
@@ -383,6 +389,7 @@ Partial Friend Class Graph_UC
                             End If
                         End If
                     Next
+                    End Using
                 End If
             End If
         Catch
@@ -395,7 +402,7 @@ Partial Friend Class Graph_UC
 
             If GraphGraphset.GraphType = GraphData_Form.formusageEnum.formusagePumpSystemCurve Or
                     GraphGraphset.GraphType = GraphData_Form.formusageEnum.formusageNotvisible Then
-                Dim labelFont As New Font(Me.Font.FontFamily.Name, 8)
+                Using labelFont As New Font(Me.Font.FontFamily.Name, 8)
                 For Each sp7 As SeriesAndPointIndex In PFARecords
 
                     Dim dxDiag As DevExpress.XtraCharts.SwiftPlotDiagram = CType(GRA_Data.Diagram, DevExpress.XtraCharts.SwiftPlotDiagram)
@@ -421,10 +428,10 @@ Partial Friend Class Graph_UC
                             newjrect.text = ""
                             newjrect.point = sp7
                             JCTrects.Add(newjrect)
-                            Dim sbrush As New SolidBrush(GRA_Data.Series(sp7.Series).View.Color)
-                            Dim spen As New Pen(GRA_Data.Series(sp7.Series).View.Color, CSng(2))
+                            Using sbrush As New SolidBrush(GRA_Data.Series(sp7.Series).View.Color), spen As New Pen(GRA_Data.Series(sp7.Series).View.Color, CSng(2))
                             e.Graphics.DrawLine(spen, rect.X, rect.Bottom, rect.Right, rect.Top)
                             e.Graphics.DrawLine(spen, rect.X, rect.Y, rect.Right, rect.Bottom)
+                            End Using
                         End If
                     End If
                 Next
@@ -449,13 +456,14 @@ Partial Friend Class Graph_UC
                             newjrect.text = ""
                             newjrect.point = sp7
                             JCTrects.Add(newjrect)
-                            Dim sbrush As New SolidBrush(GRA_Data.Series(sp7.Series).View.Color)
-                            Dim spen As New Pen(GRA_Data.Series(sp7.Series).View.Color, CSng(2))
+                            Using sbrush As New SolidBrush(GRA_Data.Series(sp7.Series).View.Color), spen As New Pen(GRA_Data.Series(sp7.Series).View.Color, CSng(2))
                             e.Graphics.DrawLine(spen, rect.X, rect.Bottom, rect.Right, rect.Top)
                             e.Graphics.DrawLine(spen, rect.X, rect.Y, rect.Right, rect.Bottom)
+                            End Using
                         End If
                     End If
                 Next
+                End Using
             End If
         Catch ex As Exception
 
