@@ -76,7 +76,7 @@ Partial Friend Class Graph_UC
             End If
 
         Catch ex As Exception
-
+            Me.RecordAnimation = False
         End Try
         ' Play starts even when recording setup fails, because the Catch above swallows the error.
         Me.BTN_Play_Click(eventSender, eventArgs)
@@ -255,6 +255,10 @@ Partial Friend Class Graph_UC
                     TransOutFile.CloseFile(False)
                 End If
             Next
+            If timesteps = Integer.MinValue Then
+                timesteps = 0
+                freq = 1
+            End If
 
 
             ' Slider units are timesteps / freq. For example, 1000 steps at freq 2 gives Maximum
@@ -502,7 +506,7 @@ Partial Friend Class Graph_UC
                         If Me.PlotType = CodeBase.GlobalDeclarations.GraphTypeEnum.Profile Then
                             AnimationGraph?.SeriesByTimestep(CurrentStep).AddRange(AFTGraphFunctions.BuildProfileSeriesForScenarioAtTimeStep(AnimationGraph, scen, intTimeStep, Me.ScenarioIDXsExisting.Count > 1))
                         End If
-                        If Me.AnimationType = paramValEnum.paramValAnimateOutfile Then TransOutFile.CloseFile(False) ' do this to get the profile
+                        TransOutFile.CloseFile(False) ' do this to get the profile
                         If Me.RecordAnimation Then Me.WriteMovie()
                         ShowDataPointData(True)
                     End If
@@ -514,6 +518,7 @@ Partial Friend Class Graph_UC
             Next
             loopnum += 1
         Next
+        TransOutFile.CloseFile(False)
         If Not Me.AnimationMode = AnimationModeEnum.AnimationModeInitialize Then
             AnimationGraph.Plot(Me, Me.CurrentStep, False)
         End If
