@@ -155,7 +155,7 @@ Partial Friend Class Graph_UC
                     Me.GraphSetFonts(GraphAreaEnum.XAxis, New System.Drawing.Font(fontDialog.Font.FontFamily.Name, GraphAxisX.Title.Font.Size, fontDialog.Font.Style))
                     Me.GraphSetFonts(GraphAreaEnum.YAxis, New System.Drawing.Font(fontDialog.Font.FontFamily.Name, GraphAxisY.Title.Font.Size, fontDialog.Font.Style))
                     Me.GraphSetFonts(GraphAreaEnum.YAxis2, New System.Drawing.Font(fontDialog.Font.FontFamily.Name, GraphAxisY2.Title.Font.Size, fontDialog.Font.Style))
-                    Me.GraphSetFonts(GraphAreaEnum.Legend, New System.Drawing.Font(fontDialog.Font.FontFamily.Name, GraphAxisY2.Title.Font.Size, fontDialog.Font.Style))
+                    Me.GraphSetFonts(GraphAreaEnum.Legend, New System.Drawing.Font(fontDialog.Font.FontFamily.Name, GRA_Data.Legend.Font.Size, fontDialog.Font.Style))
                 End If
             Case e.Item Is tb_gr_DeleteAnnot
                 ' Only annotations can be deleted this way; any other selected object is ignored.
@@ -199,6 +199,7 @@ Partial Friend Class Graph_UC
                 frm.StartPosition = FormStartPosition.CenterScreen
                 frm.SetSeries(GRA_Data, Nothing)
                 frm.ShowDialog()
+                frm.Dispose()
             Case e.Item Is tb_Gr_FmtTitle
                 SetupFormatMenu(GraphAreaEnum.Header, False)
                 LoadControlForm(Me.pnlTextScale, True, False)
