@@ -481,7 +481,9 @@ Partial Module Graphics
             ShowTime = OtherVisualOpt.ShowTime
 
             Font = OtherVisualOpt.Font
+            TitleFont.Dispose()
             TitleFont = OtherVisualOpt.TitleFont
+            LegendFont.Dispose()
             LegendFont = OtherVisualOpt.LegendFont
 
             VRTitleX = OtherVisualOpt.VRTitleX
@@ -569,7 +571,7 @@ Partial Module Graphics
                 ' The design requirement loops take their bound from the current constraint sets,
                 ' the same value ResizeDRArrays used to size these arrays. The source must have
                 ' been sized against the same sets.
-                For DRIndex = 0 To PipeConstraints.NumConstraintSets
+                For DRIndex = 0 To If(PipeConstraints Is Nothing, 0, PipeConstraints.NumConstraintSets)
                     PipeDesignRequirements(ModeInt, DRIndex) = OtherVisualOpt.PipeDesignRequirements(ModeInt, DRIndex)
                 Next DRIndex
 
@@ -583,7 +585,7 @@ Partial Module Graphics
                     JctUnits(ModeInt, ParamIndex) = OtherVisualOpt.JctUnits(ModeInt, ParamIndex)
                 Next ParamIndex
 
-                For DRIndex = 0 To JctConstraints.NumConstraintSets
+                For DRIndex = 0 To If(JctConstraints Is Nothing, 0, JctConstraints.NumConstraintSets)
                     JctDesignRequirements(ModeInt, DRIndex) = OtherVisualOpt.JctDesignRequirements(ModeInt, DRIndex)
                 Next DRIndex
 
@@ -592,7 +594,7 @@ Partial Module Graphics
                     PumpUnits(ModeInt, ParamIndex) = OtherVisualOpt.PumpUnits(ModeInt, ParamIndex)
                 Next ParamIndex
 
-                For DRIndex = 0 To PumpConstraints.NumConstraintSets
+                For DRIndex = 0 To If(PumpConstraints Is Nothing, 0, PumpConstraints.NumConstraintSets)
                     PumpDesignRequirements(ModeInt, DRIndex) = OtherVisualOpt.PumpDesignRequirements(ModeInt, DRIndex)
                 Next DRIndex
 
@@ -601,7 +603,7 @@ Partial Module Graphics
                     ValveUnits(ModeInt, ParamIndex) = OtherVisualOpt.ValveUnits(ModeInt, ParamIndex)
                 Next ParamIndex
 
-                For DRIndex = 0 To CVConstraints.NumConstraintSets
+                For DRIndex = 0 To If(CVConstraints Is Nothing, 0, CVConstraints.NumConstraintSets)
                     ValveDesignRequirements(ModeInt, DRIndex) = OtherVisualOpt.ValveDesignRequirements(ModeInt, DRIndex)
                 Next DRIndex
 
