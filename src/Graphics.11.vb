@@ -397,14 +397,16 @@ Partial Module Graphics
         End Sub
 
         Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
+            Dim curTitleFont As Font = Nothing
+            Dim font As Font = Nothing
             ' Any exception ends the paint silently, and can leave a partly drawn legend.
             Try
                 Dim loc As System.Drawing.Point = New Point(CInt(Location.X), CInt(Location.Y))
 
 
                 Dim curFont As Font = GlobalLayerSettings.LegendFont
-                Dim curTitleFont As Font = New Font(curFont, curFont.Style Or FontStyle.Bold)
-                Dim fontBrush As SolidBrush = New SolidBrush(Color.Black)
+                curTitleFont = New Font(curFont, curFont.Style Or FontStyle.Bold)
+                Dim fontBrush As Brush = Brushes.Black
 
                 Dim layerid As Integer = FORMMDI.WorkspaceLayers.CurrentColorMapLayerID
                 ' With no colour-map layer nothing is drawn, and the size stays as last set. A
@@ -441,7 +443,7 @@ Partial Module Graphics
                 Dim titleTextSize As SizeF = g.MeasureString(titleText, curTitleFont)
                 Dim titleTextHeight As Single = titleTextSize.Height
                 ' Tick labels use the legend font two points smaller.
-                Dim font As Font = New Font(curFont.FontFamily.Name, curFont.SizeInPoints - 2, curFont.Style)
+                font = New Font(curFont.FontFamily.Name, curFont.SizeInPoints - 2, curFont.Style)
                 Dim fontsize As SizeF = g.MeasureString(titleText, font)
                 Dim txtHeight As Single = fontsize.Height
                 ' The colour bar is 50 wide and ten small-font lines tall. It sits below the title
@@ -475,7 +477,7 @@ Partial Module Graphics
                 ' 150.
                 Width = Math.Max(150, (titleTextSize.Width + 12))
 
-                g.FillRectangle(New SolidBrush(Color.White), Me.Bounds)
+                g.FillRectangle(Brushes.White, Me.Bounds)
 
 
                 g.DrawString(titleText, curTitleFont, fontBrush, loc.X + 6, loc.Y + 8)
@@ -488,8 +490,11 @@ Partial Module Graphics
                     txtStartPt.Y += txtHeight
                 Next
 
-                g.DrawRectangle(New Pen(Color.Black, 1), Left, Top, Width - 1, Height - 1)
+                g.DrawRectangle(Pens.Black, Left, Top, Width - 1, Height - 1)
             Catch ex As Exception
+            Finally
+                If curTitleFont IsNot Nothing Then curTitleFont.Dispose()
+                If font IsNot Nothing Then font.Dispose()
             End Try
         End Sub
         ''' <summary>
@@ -545,7 +550,7 @@ Partial Module Graphics
 
         Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
             Try
-                Dim fontBrush As SolidBrush = New SolidBrush(Color.Black)
+                Dim fontBrush As Brush = Brushes.Black
                 Dim loc As System.Drawing.Point = New Point(CInt(Location.X), CInt(Location.Y))
 
                 Dim textsize As SizeF = g.MeasureString(timeText, GlobalLayerSettings.LegendFont)
@@ -559,7 +564,7 @@ Partial Module Graphics
                 Height = h + 10
 
                 g.DrawString(timeText, GlobalLayerSettings.LegendFont, fontBrush, New PointF(loc.X + 5, loc.Y + 5))
-                g.DrawRectangle(New Pen(Color.Black, 1), Left, Top, Width - 1, Height - 1)
+                g.DrawRectangle(Pens.Black, Left, Top, Width - 1, Height - 1)
             Catch ex As Exception
             End Try
         End Sub
