@@ -416,7 +416,7 @@ Partial Module Graphics
             End If
             Dim outputGroup() As OutputParameter = GetOutputParamGroupFromGroupNumber(Group)
             If Group = OutputParamGroupEnum.paramGroupPipe Or XTSEnabled = True Or (SSLEnabled = True And Group = OutputParamGroupEnum.paramGroupSlurry) Then
-                If outputGroup(ParamID).InputType Then
+                If outputGroup(Math.Abs(ParamID)).InputType Then
                     'If parameter is a pipe-property, then load the input data to the value array, DblMax().
                     GetPipeOutputVars(DblMax, ParamID, Units, 0)
                 Else
@@ -432,6 +432,7 @@ Partial Module Graphics
                         Next
                         LoadColorMapLegend(FORMMDI.WorkspaceLayers.CurrentColorMapLayerID)
                         ApplyPipeAndJunctionLayers()
+                        TransOutFile.CloseFile()
                         Exit Sub
                     Else
                         If SSLEnabled = True And Group = OutputParamGroupEnum.paramGroupSlurry Then
@@ -451,6 +452,7 @@ Partial Module Graphics
                     Next
 
                     LoadColorMapLegend(FORMMDI.WorkspaceLayers.CurrentColorMapLayerID)
+                    TransOutFile.CloseFile()
                     Exit Sub
                 End If
             End If
