@@ -38,6 +38,8 @@ Partial Module Graphics
             End If
         End Sub
 
+        Private ScaledButtonFont As Font
+
         Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
             Dim docScale As Single = FORMWorkspace.DiagramWS.DocScale
             Dim horizontalScroll As Integer = FORMWorkspace.DiagramWS.HorizontalScrollBar.Value
@@ -54,7 +56,13 @@ Partial Module Graphics
                 ' The button keeps its base size at docScale 1 and scales with zoom. Its font is
                 ' 10 pt times the scale, so 5 pt at 0.5.
                 Me.Button.Size = New Size(CInt(Math.Round(ButtonBaseSize.Width * docScale)), CInt(Math.Round(ButtonBaseSize.Height * docScale)))
-                Me.Button.Font = New Font(Button.Font.FontFamily, docScale * 10.0!)
+                If ScaledButtonFont Is Nothing OrElse ScaledButtonFont.Size <> docScale * 10.0! Then
+                    ' Only a font made here is disposed; the first one is the shared GraphAxesFont.
+                    Dim oldFont As Font = ScaledButtonFont
+                    ScaledButtonFont = New Font(Button.Font.FontFamily, docScale * 10.0!)
+                    Me.Button.Font = ScaledButtonFont
+                    If oldFont IsNot Nothing Then oldFont.Dispose()
+                End If
                 Me.Button.Location = New Point(ButtonXLocation, ButtonYLocation)
                 Me.Button.Visible = True
             End If
@@ -118,7 +126,9 @@ Partial Module Graphics
                 ChartHeight = CInt(Math.Floor((My.Resources.aft16_AnalysisSetup_Undefined.Height) * docScale))
                 ChartXLocation = CInt(Math.Floor(((Me.Right - 48) * docScale) - horizontalScroll))
                 ChartYLocation = CInt(Math.Floor(((Me.Top + 28) * docScale) - verticalScroll))
+                Dim oldImage As Image = UndefinedIcon.Image
                 UndefinedIcon.Image = ResizeImage(My.Resources.aft16_AnalysisSetup_Undefined, New Size(ChartWidth, ChartHeight), Drawing2D.InterpolationMode.HighQualityBicubic, True)
+                If oldImage IsNot Nothing AndAlso oldImage IsNot UndefinedIcon.Image Then oldImage.Dispose()
                 UndefinedIcon.Size = New Size(ChartWidth, ChartHeight)
                 UndefinedIcon.Location = New Point(ChartXLocation, ChartYLocation)
                 UndefinedIcon.Visible = True
@@ -184,11 +194,11 @@ Partial Module Graphics
                 ' 1.5 moves 20 units.
                 Dim deltaX As Single = (e.X - X) * (1 / FORMWorkspace.DiagramWS.DocScale)
                 Dim deltaY As Single = (e.Y - Y) * (1 / FORMWorkspace.DiagramWS.DocScale)
+                ' The reference point moves on every mouse move, so each delta is measured from
+                ' the previous move.
+                X = e.X
+                Y = e.Y
                 If Movable Then
-                    ' The reference point moves only when this annotation moves, so when it is not
-                    ' movable the delta is measured from the press point.
-                    X = e.X
-                    Y = e.Y
                     If FORMWorkspace.DiagramWS.Selection.Contains(Me) Then
                         DoMove(FORMWorkspace.DiagramWS, Location, New PointF(Left + deltaX, Top + deltaY))
                     End If
@@ -232,9 +242,9 @@ Partial Module Graphics
                 Dim objIndices As Tuple(Of List(Of Integer), List(Of Integer)) = GetObjectIndicesInGraphDefinition()
                 'get the pipes and nodes in the graph and add to selection
                 For Each pipeIndex In objIndices.Item1
-                    ' Processing stops at the first index that is out of range or has no object,
-                    ' and the remaining indices in the list are skipped.
-                    If pipeIndex >= PipeObj.Count OrElse PipeObj(pipeIndex) Is Nothing Then Exit For
+                    ' An index that is out of range or has no object is skipped, and the
+                    ' remaining indices in the list are still processed.
+                    If pipeIndex >= PipeObj.Count OrElse PipeObj(pipeIndex) Is Nothing Then Continue For
                     If Not FORMWorkspace.DiagramWS.Selection.Contains(PipeObj(pipeIndex).GoPipe) Then FORMWorkspace.DiagramWS.Selection.Add(PipeObj(pipeIndex).GoPipe)
                     PipeObj(pipeIndex).Selected = True
                     ' Only pipes that were movable before are recorded, so OnLostSelection
@@ -244,7 +254,7 @@ Partial Module Graphics
                     PipeObj(pipeIndex).GoPipe.Movable = False
                 Next
                 For Each jctIndex In objIndices.Item2
-                    If jctIndex >= JctObj.Count OrElse JctObj(jctIndex) Is Nothing Then Exit For
+                    If jctIndex >= JctObj.Count OrElse JctObj(jctIndex) Is Nothing Then Continue For
                     If Not FORMWorkspace.DiagramWS.Selection.Contains(JctObj(jctIndex).GoJunction) Then FORMWorkspace.DiagramWS.Selection.Add(JctObj(jctIndex).GoJunction)
                     JctObj(jctIndex).Selected = True
                     If JctObj(jctIndex).GoJunction.Movable Then UnlockJcts.Add(jctIndex)
