@@ -269,7 +269,7 @@ Partial Module FileIO_Mod
             Loop
 
             'Write data to be replaced
-            If StreamReader.EndOfStream Then
+            If StreamReader.EndOfStream AndAlso TextString <> "[PrintPageConfig]" Then
                 TempStreamWriter.WriteLine()
                 TempStreamWriter.WriteLine("[PrintPageConfig]")
             End If
