@@ -219,7 +219,7 @@ Read_Err:
         Loop
 
         ' When the source is used up, a blank line and the heading are added before the keys.
-        If SourceStream.EndOfStream Then
+        If SourceStream.EndOfStream AndAlso InString <> "[Module Startup]" Then
             NewStream.WriteLine()
             NewStream.WriteLine("[Module Startup]")
         End If
