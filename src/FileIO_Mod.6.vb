@@ -393,7 +393,7 @@ GetDefaults:
             f.WriteLine(STemp)
         Loop
 
-        If q.EndOfStream Then
+        If q.EndOfStream AndAlso STemp <> "[Layout]" Then
             'Reached end of file before [Layout] section
             f.WriteLine("[Layout]")
         End If
@@ -438,7 +438,7 @@ GetDefaults:
             STemp = q.ReadLine()
         Loop
 
-        If Not q.EndOfStream Then
+        If (Not String.IsNullOrEmpty(STemp)) AndAlso STemp.Substring(0, 1) = "[" Then
             'the last [ ] block wasn't the [Layout] block
             f.WriteLine(STemp)
 
@@ -488,7 +488,7 @@ GetDefaults:
             f.WriteLine(STemp)
         Loop
 
-        If q.EndOfStream Then
+        If q.EndOfStream AndAlso STemp <> "[Primary]" Then
             'Reached end of file before [Primary] section
             f.WriteLine("[Primary]")
         End If
@@ -535,7 +535,7 @@ GetDefaults:
         Do Until ((Not String.IsNullOrEmpty(STemp) AndAlso STemp.Substring(0, 1) = "[")) Or q.EndOfStream
             STemp = q.ReadLine()
         Loop
-        If Not q.EndOfStream Then
+        If (Not String.IsNullOrEmpty(STemp)) AndAlso STemp.Substring(0, 1) = "[" Then
             'the last [ ] block wasn't the [Primary] block
             f.WriteLine(STemp)
             STemp = ""
