@@ -520,7 +520,7 @@ SetEnglish:
 
             ' Reaching the end without a match means the section did not exist. It is added after
             ' a blank line, and the skip loop below then does nothing.
-            If sr.EndOfStream Then
+            If sr.EndOfStream AndAlso Line <> "[Global Layer Preferences]" Then
                 sw.WriteLine()
                 sw.WriteLine("[Global Layer Preferences]")
             End If
@@ -553,7 +553,7 @@ SetEnglish:
             Do Until (Not String.IsNullOrEmpty(Line) AndAlso Line.Substring(0, 1) = "[") Or sr.EndOfStream
                 Line = sr.ReadLine
             Loop
-            If Not sr.EndOfStream Then
+            If (Not String.IsNullOrEmpty(Line)) AndAlso Line.Substring(0, 1) = "[" Then
                 sw.WriteLine(Line)
                 Line = ""
                 Do Until sr.EndOfStream
