@@ -475,7 +475,7 @@ AfterInputError:
 
         ' If the whole file was read without finding the heading, a blank line and a new heading
         ' are appended so the graph settings still get their own section.
-        If oldfile.EndOfStream Then 'no control section found
+        If oldfile.EndOfStream AndAlso ToUpperAFT(FileString) <> SectionHeading Then 'no control section found
             newfile.WriteLine()
             newfile.WriteLine(SectionHeading)
         End If
