@@ -372,7 +372,7 @@ Partial Module FileIO_Mod
         '   If there aren't any other parameters after the previously stored [Solution Preferences] data
         '   then finish the writing of the section and don't bother reading the remainder
         '   of the input file
-        If ExistStreamReader.EndOfStream = True Then
+        If ExistStreamReader.EndOfStream = True AndAlso NextLine <> NewSectionHeading Then
             ' Reaching the end of the stream here means the heading was never found, so the
             ' section is appended at the end after a blank separator line.
             PrefStreamWriter.WriteLine()
@@ -392,9 +392,9 @@ Partial Module FileIO_Mod
             NextLine = ExistStreamReader.ReadLine
         Loop
 
-        ' Not being at the end of the stream means the skip loop has already read the next
-        ' heading. It is written here before the rest of the file is copied.
-        If ExistStreamReader.EndOfStream = False Then
+        ' A heading left by the skip loop, even one on the last line, is written here before
+        ' the rest of the file is copied.
+        If NextLine <> vbNullString AndAlso NextLine.Substring(0, 1) = "[" Then
             ' Write the bracketed Text string to the temp file.
             PrefStreamWriter.WriteLine(NextLine)
 
@@ -446,7 +446,7 @@ Partial Module FileIO_Mod
         '   If there aren't any other parameters after the previously stored [System Data Preferences] data
         '   then finish the writing of the section and don't bother reading the remainder
         '   of the input file
-        If ExistStreamReader.EndOfStream = True Then
+        If ExistStreamReader.EndOfStream = True AndAlso NextLine <> NewSectionHeading Then
             PrefStreamWriter.WriteLine()
             PrefStreamWriter.WriteLine(NewSectionHeading)
         End If
@@ -461,7 +461,7 @@ Partial Module FileIO_Mod
             NextLine = ExistStreamReader.ReadLine
         Loop
 
-        If ExistStreamReader.EndOfStream = False Then
+        If NextLine <> vbNullString AndAlso NextLine.Substring(0, 1) = "[" Then
             ' Write the bracketed Text string to the temp file.
             PrefStreamWriter.WriteLine(NextLine)
 
@@ -584,7 +584,7 @@ Partial Module FileIO_Mod
         '   If there aren't any other parameters after the previously stored [Advanced Solution Parameters] data
         '   then finish the writing of the section and don't bother reading the remainder
         '   of the input file
-        If ExistStreamReader.EndOfStream = True Then
+        If ExistStreamReader.EndOfStream = True AndAlso NextLine <> NewSectionHeading Then
             PrefStreamWriter.WriteLine()
             PrefStreamWriter.WriteLine(NewSectionHeading)
         End If
@@ -599,7 +599,7 @@ Partial Module FileIO_Mod
             NextLine = ExistStreamReader.ReadLine
         Loop
 
-        If ExistStreamReader.EndOfStream = False Then
+        If NextLine <> vbNullString AndAlso NextLine.Substring(0, 1) = "[" Then
             ' Write the bracketed Text string to the temp file.
             PrefStreamWriter.WriteLine(NextLine)
 
