@@ -377,7 +377,7 @@ Partial Module FileIO_Mod
         Loop
         ' If the header is never found, a blank line and a new [Database Connections] section are
         ' appended before the connections are written.
-        If InStream.EndOfStream = True Then
+        If InStream.EndOfStream = True AndAlso INIInputStr <> "[Database Connections]" Then
             OutStream.WriteLine()
             OutStream.WriteLine("[Database Connections]")
         End If
@@ -392,7 +392,7 @@ Partial Module FileIO_Mod
         Loop
         ' When another section follows, its header and every remaining line are copied unchanged
         ' apart from trimming.
-        If InStream.EndOfStream = False Then
+        If (Not String.IsNullOrEmpty(INIInputStr)) AndAlso INIInputStr.Substring(0, 1) = "[" Then
             OutStream.WriteLine(INIInputStr)
             INIInputStr = ""
             Do Until InStream.EndOfStream = True
