@@ -1568,9 +1568,9 @@ Friend Module GlobalDeclarations
                     writer.WriteLine(lineText)
                 Loop
 
-                ' At end of stream a blank line and the heading are appended, and the preferences
+                ' When the heading is not found, a blank line and the heading are appended, and the preferences
                 ' follow them.
-                If reader.EndOfStream Then
+                If reader.EndOfStream AndAlso lineText <> "[Sizing Preferences]" Then
                     writer.WriteLine()
                     writer.WriteLine("[Sizing Preferences]")
                 End If
@@ -1588,7 +1588,7 @@ Friend Module GlobalDeclarations
                 Loop
 
                 'copy the rest of the file
-                If Not reader.EndOfStream Then
+                If (Not String.IsNullOrEmpty(lineText)) AndAlso lineText.Substring(0, 1) = "[" Then
                     ' lineText still holds the heading that stopped the skip loop, so it is
                     ' written before the rest of the file.
                     writer.WriteLine(lineText)
@@ -1612,7 +1612,7 @@ Friend Module GlobalDeclarations
                 FileIO_Mod.BackupFile(FilePathObj.pathtypeEnum.pathtypeINIFile)
             Catch ex As Exception
                 Dim newWriter As StreamWriter
-                If reader Is Nothing Then
+                If reader Is Nothing AndAlso Not FileExists(INI_FileName) Then
                     newWriter = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                     newWriter.Close()
                 End If
