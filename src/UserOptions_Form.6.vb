@@ -164,9 +164,9 @@ cleanup:
             If StartLine > 0 Then .UndefinedColor = ColorTranslator.FromOle(CInteger(InpVal, False))
 
             GetInputLine("ClosedJctColor", StartLine, InpVal, ErrMsg)
-            ' Unlike the keys above, a missing ClosedJctColor sends the whole color group to the
-            ' defaults.
-            If StartLine = 0 Then GoTo cleanup
+            ' Like the keys above, a missing ClosedJctColor sends the color group to the defaults
+            ' only when LineInput is set.
+            If StartLine = 0 And LineInput Then GoTo cleanup
             If StartLine > 0 Then .ClosedJctColor = ColorTranslator.FromOle(CInteger(InpVal, False))
 
         End With
