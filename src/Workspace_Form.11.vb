@@ -232,11 +232,6 @@ Partial Friend Class Workspace_Form
         For Each KevValPair As KeyValuePair(Of Integer, EGISWrapper) In EGISWrapperDictionary
             Dim EGISWrapperKey As Integer = KevValPair.Key
             Dim EGISWrapper As EGISWrapper = KevValPair.Value
-            If FormProgressBar.Cancelled = True Then
-                FormProgressBar.Close()
-                Import_Cancel()
-                Exit Sub
-            End If
 
             'Save Total Shape Count for all Shape Files
             TotalShapeCount = EGISWrapper.GetShapes.Count
@@ -255,6 +250,11 @@ Partial Friend Class Workspace_Form
                     GISPlaceJunctions(EGISWrapper, FormProgressBar)
 
             End Select
+            If FormProgressBar.Cancelled = True Then
+                FormProgressBar.Close()
+                Import_Cancel()
+                Exit Sub
+            End If
         Next
 
         FormProgressBar.Close()
@@ -271,6 +271,7 @@ Partial Friend Class Workspace_Form
             End With
             UnknownJunction.StartPosition = FormStartPosition.CenterScreen
             UnknownJunction.ShowDialog(Me)
+            UnknownJunction.Dispose()
         End If
 
         If DataConversionErrorString IsNot Nothing Then
@@ -283,6 +284,7 @@ Partial Friend Class Workspace_Form
             End With
             ConversionError.StartPosition = FormStartPosition.CenterScreen
             ConversionError.ShowDialog(Me)
+            ConversionError.Dispose()
         End If
 
     End Sub
@@ -352,11 +354,7 @@ Partial Friend Class Workspace_Form
         For Each ShapefileData As ShapeData In EGISWrapperPipes.GetShapes
 
             'Exit if the user clicks cancel
-            If FormProgressBar.Cancelled = True Then
-                FormProgressBar.Close()
-                Import_Cancel()
-                Exit Sub
-            End If
+            If FormProgressBar.Cancelled = True Then Exit Sub
 
             'Links in shapefile treated as pipes
             For Each PointList As KeyValuePair(Of Integer, List(Of PointData)) In ShapefileData.GetParts
@@ -534,11 +532,7 @@ Partial Friend Class Workspace_Form
         For Each ShapefileData As ShapeData In EGISWrapperJunctions.GetShapes
 
             'Stop processing if the user clicks cancel
-            If FormProgressBar.Cancelled = True Then
-                FormProgressBar.Close()
-                Import_Cancel()
-                Exit Sub
-            End If
+            If FormProgressBar.Cancelled = True Then Exit Sub
 
             ' Drag snapping is turned off before placement so that grid snapping does not shift
             ' placed objects.
