@@ -136,10 +136,10 @@ Partial Friend Class Spray
                 Else
                     If (CurveFitType = 1) Or (CurveFitType = -2) Then
                         ' Always five cells, to match the five empty cells written for LossType 0
-                        ' and 1. NumCurveFitConsts is the highest index read, not a count. With
-                        ' NumCurveFitConsts = 2, constants 0, 1 and 2 are written, then two zeros.
+                        ' and 1. NumCurveFitConsts is a count. With NumCurveFitConsts = 2,
+                        ' constants 0 and 1 are written, then three zeros.
                         For cnt = 0 To 4
-                            If cnt <= NumCurveFitConsts Then
+                            If cnt < NumCurveFitConsts Then
                                 ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(cnt)))
                             Else
                                 ClipSB.Append(vbTab & ToSTR(0))
@@ -480,10 +480,10 @@ Partial Friend Class Spray
                     ReturnValue = "N/A"
                 ElseIf (CurveFitType = 1) Or (CurveFitType = -2) Then
                     Dim ReturnString As String = ""
-                    ' Gives five comma-separated numbers. NumCurveFitConsts = 1 gives "c0, c1, 0,
+                    ' Gives five comma-separated numbers. NumCurveFitConsts = 2 gives "c0, c1, 0,
                     ' 0, 0".
                     For c As Integer = 0 To 4
-                        If c <= NumCurveFitConsts Then
+                        If c < NumCurveFitConsts Then
                             If c <> 0 Then ReturnString &= ", "
                             ReturnString = ReturnString & ToSTR(mvarCurveFitConstant(c))
                         Else
