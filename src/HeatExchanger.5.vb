@@ -98,12 +98,10 @@ Partial Friend Class HeatExchanger
                         ' exactly five cells are added.
                         If CurveFitType = GlobalDeclarations.CurveFitEnum.Polynomial1 Or CurveFitType = -2 Then
                             For M = 0 To 4
-                                ' NumCurveFitConsts is compared as the highest index used, not as
-                                ' a count, and missing constants are padded with zero. With
-                                ' NumCurveFitConsts = 2 the cells are c0, c1, c2, 0, 0. The array
-                                ' must hold at least NumCurveFitConsts + 1 entries, capped at
-                                ' index 4.
-                                If M <= NumCurveFitConsts Then
+                                ' NumCurveFitConsts is a count, and missing constants are padded
+                                ' with zero. With NumCurveFitConsts = 2 the cells are c0, c1, 0, 0,
+                                ' 0.
+                                If M < NumCurveFitConsts Then
                                     ClipSB.Append(vbTab & CommonStrings.ToSTR(mvarCurveFitConstant(M)))
                                 Else
                                     ClipSB.Append(vbTab & CommonStrings.ToSTR(0))
