@@ -138,12 +138,10 @@ Partial Friend Class ReliefValve
                         ' constant cells.
                         If CurveFitType = 1 Or CurveFitType = -2 Then
                             ' Always five cells. Constants at index 0 through NumCurveFitConsts
-                            ' are written and the rest are padded with 0. For example,
-                            ' NumCurveFitConsts = 2 gives c0, c1, c2, 0, 0. mvarCurveFitConstant
-                            ' needs entries up to index NumCurveFitConsts, or up to 4 if that is
-                            ' smaller.
+                            ' - 1 are written and the rest are padded with 0. For example,
+                            ' NumCurveFitConsts = 2 gives c0, c1, 0, 0, 0.
                             For i As Integer = 0 To 4
-                                If i <= NumCurveFitConsts Then
+                                If i < NumCurveFitConsts Then
                                     ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(i)))
                                 Else
                                     ClipSB.Append(vbTab & ToSTR(0))
