@@ -162,11 +162,10 @@ Partial Friend Class ReliefValve
 							xstr = ""
 							For i As Integer = 0 To 4
 								If i <> 0 Then xstr = xstr & ", "
-								' Five constants are always shown, and indices above
-								' NumCurveFitConsts print "0". With NumCurveFitConsts = 2 the text
-								' is "c0, c1, c2, 0, 0". So mvarCurveFitConstant must hold indices
-								' up to the smaller of NumCurveFitConsts and 4.
-								If i <= NumCurveFitConsts Then
+								' Five constants are always shown, and indices from
+								' NumCurveFitConsts on print "0". With NumCurveFitConsts = 2 the text
+								' is "c0, c1, 0, 0, 0".
+								If i < NumCurveFitConsts Then
 									xstr = xstr & ToSTR(mvarCurveFitConstant(i))
 								Else
 									xstr = xstr & "0"
