@@ -1642,7 +1642,7 @@ Friend Class Orifice
                             ' Always five constant cells, padded with 0 beyond the defined
                             ' constants.
                             For i = 0 To 4
-                                If i <= NumCurveFitConsts Then
+                                If i < NumCurveFitConsts Then
                                     ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(i)))
                                 Else
                                     ClipSB.Append(vbTab & ToSTR(0))
@@ -1866,7 +1866,7 @@ Friend Class Orifice
                             Dim StrVal As String = ""
                             Dim i As Integer
                             For i = 0 To 4
-                                If i <= NumCurveFitConsts Then
+                                If i < NumCurveFitConsts Then
                                     If i <> 0 Then StrVal &= ", "
                                     StrVal &= ToSTR(mvarCurveFitConstant(i))
                                 Else
