@@ -114,12 +114,12 @@ Partial Class CheckValve
 
                 If CheckValve.checkvalveCurveFitType.Constants = CurveFitType Or CheckValve.checkvalveCurveFitType.Deceleration = CurveFitType Then
                     Dim strCoefs As String = ""
-                    ' Only the first five coefficients, indices 0 to 4, are listed. An index above
-                    ' NumCurveFitConsts prints "0". For example, NumCurveFitConsts = 2 gives "c0,
-                    ' c1, c2, 0, 0".
+                    ' Only the first five coefficients, indices 0 to 4, are listed. An index of
+                    ' NumCurveFitConsts or above prints "0". For example, NumCurveFitConsts = 2
+                    ' gives "c0, c1, 0, 0, 0".
                     For Ndx As Integer = 0 To 4
                         If Ndx <> 0 Then strCoefs &= ", "
-                        If Ndx <= NumCurveFitConsts Then strCoefs &= ToSTR(mvarCurveFitConstant(Ndx)) Else strCoefs &= "0"
+                        If Ndx < NumCurveFitConsts Then strCoefs &= ToSTR(mvarCurveFitConstant(Ndx)) Else strCoefs &= "0"
                     Next Ndx
 
                     Dim rdsTemp As RawDataSet = RawDataManager(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
