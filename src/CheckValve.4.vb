@@ -171,12 +171,10 @@ Partial Friend Class CheckValve
                         If CurveFitType = 1 Or CurveFitType = -2 Then 'equation or standard
                             'Show curve fit equation constants
                             For ConstraintNum = 0 To 4
-                                ' Indexes 0 through NumCurveFitConsts are read, up to 4 at most.
-                                ' For example, NumCurveFitConsts = 2 shows constants 0, 1 and 2
-                                ' and pads the last two cells with 0. mvarCurveFitConstant must
-                                ' have at least NumCurveFitConsts + 1 entries (five at most), or
-                                ' the read fails.
-                                If ConstraintNum <= NumCurveFitConsts Then
+                                ' Indexes 0 through NumCurveFitConsts - 1 are read, up to 4 at
+                                ' most. For example, NumCurveFitConsts = 2 shows constants 0 and 1
+                                ' and pads the last three cells with 0.
+                                If ConstraintNum < NumCurveFitConsts Then
                                     ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(ConstraintNum)))
                                 Else
                                     'Constant is not a valid constant -- pad with 0's in grid to
