@@ -1723,10 +1723,9 @@ Partial Friend Class AS_GSCVariablesUC
                     CMB_VariableEditor.Items.AddRange(BuildComboListVariableLinks(e.Row))
 
             End Select
-            ' Widens the drop-down to the widest item. The scroll bar width plus 5 is added
-            ' whenever a wider item is found and the list has more items than MaxDropDownItems.
-            ' For example, items measuring 150 and 200 pixels, 10 items, MaxDropDownItems of 8 and
-            ' a 17-pixel bar give 172 and then 222.
+            ' Widens the drop-down to the widest item. The scroll bar width plus 5 is added once
+            ' when the list has more items than MaxDropDownItems. For example, items measuring 150
+            ' and 200 pixels, 10 items, MaxDropDownItems of 8 and a 17-pixel bar give 222.
             If (CMB_VariableEditor.Items.Count > 0) Then
                 Dim itemsGraphics As System.Drawing.Graphics = CMB_VariableEditor.CreateGraphics() 'Create a graphics object
                 CMB_VariableEditor.DropDownWidth = 1 'Set the initial width to 1
@@ -1734,13 +1733,13 @@ Partial Friend Class AS_GSCVariablesUC
                     Dim itemWidth As Integer = CInt(itemsGraphics.MeasureString(s, CMB_VariableEditor.Font).Width) 'Set the item width
                     If (CMB_VariableEditor.DropDownWidth < itemWidth) Then 'If the width is greater than the current dropdown width
                         CMB_VariableEditor.DropDownWidth = itemWidth 'Set the dropdown width to the item width
-
-                        'If scroll bars appear, readjust the dropdown width to account for it
-                        If (CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems) Then 'this takes into account the vertical scroll bar might be displayed
-                            CMB_VariableEditor.DropDownWidth += (SystemInformation.VerticalScrollBarWidth + 5)
-                        End If
                     End If
                 Next
+
+                'If scroll bars appear, readjust the dropdown width to account for it
+                If (CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems) Then 'this takes into account the vertical scroll bar might be displayed
+                    CMB_VariableEditor.DropDownWidth += (SystemInformation.VerticalScrollBarWidth + 5)
+                End If
                 itemsGraphics.Dispose()
             End If
         End If
