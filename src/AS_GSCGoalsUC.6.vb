@@ -218,18 +218,18 @@ Partial Friend Class AS_GSCGoalsUC
                 Dim g As System.Drawing.Graphics = CMB_GoalEditor.CreateGraphics()
                 Dim sTemp As String, exceedsHeightFlag As Boolean, iTemp As Integer
                 ' Resetting to 1 lets the width shrink to fit this list instead of keeping a wider
-                ' one from an earlier column. Later items are compared against the padded width,
-                ' so items 100 and 110 px wide, with a 17 px scroll bar and more items than
-                ' MaxDropDownItems, end at 122.
+                ' one from an earlier column. The padding is added once after the widest item is
+                ' found, so items 100 and 110 px wide, with a 17 px scroll bar and more items than
+                ' MaxDropDownItems, end at 132.
                 CMB_GoalEditor.DropDownWidth = 1
                 For Each sTemp In CMB_GoalEditor.Items
                     iTemp = CInt(g.MeasureString(sTemp, CMB_GoalEditor.Font).Width)
                     If CMB_GoalEditor.DropDownWidth < iTemp Then
                         CMB_GoalEditor.DropDownWidth = iTemp
-                        exceedsHeightFlag = CMB_GoalEditor.Items.Count > CMB_GoalEditor.MaxDropDownItems
-                        If exceedsHeightFlag Then CMB_GoalEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
                     End If
                 Next
+                exceedsHeightFlag = CMB_GoalEditor.Items.Count > CMB_GoalEditor.MaxDropDownItems
+                If exceedsHeightFlag Then CMB_GoalEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
                 g.Dispose()
             End If
         End If
