@@ -347,11 +347,12 @@ Partial Friend Class ExcelExportManager_Form
                     Dim itemWidth As Integer = CInt(g.MeasureString(CStr(objItem), CMB_ComponentEditor.Font).Width)
                     If CMB_ComponentEditor.DropDownWidth < itemWidth Then
                         CMB_ComponentEditor.DropDownWidth = itemWidth
-                        If CMB_ComponentEditor.Items.Count > 30 Then
-                            CMB_ComponentEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
-                        End If
                     End If
                 Next
+                If CMB_ComponentEditor.Items.Count > 30 Then
+                    CMB_ComponentEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
+                End If
+                g.Dispose()
             End If
         ElseIf CMB_Sheet Is GRD_ExportObjs.ColumnCollection(e.Col).Editor Then
 
@@ -391,11 +392,12 @@ Partial Friend Class ExcelExportManager_Form
                             Dim itemWidth As Integer = CInt(g.MeasureString(objItem, CMB_Sheet.Font).Width)
                             If CMB_Sheet.DropDownWidth < itemWidth Then
                                 CMB_Sheet.DropDownWidth = itemWidth
-                                If CMB_Sheet.Items.Count > 30 Then
-                                    CMB_Sheet.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
-                                End If
                             End If
                         Next
+                        If CMB_Sheet.Items.Count > 30 Then
+                            CMB_Sheet.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
+                        End If
+                        g.Dispose()
                     End If
 
             End Select
