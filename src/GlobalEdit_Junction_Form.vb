@@ -1401,17 +1401,17 @@ Friend Class GlobalEdit_Junction_Form
 
         StepNumber = StepNumberIn
         'Step and direction label bolding and font colors are set here.
-        LBL_Directions1.Font = New Drawing.Font(LBL_Directions1_Body.Font.Name, LBL_Directions1_Body.Font.Size, If(StepNumberIn = 1, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions1, LBL_Directions1_Body, If(StepNumberIn = 1, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions1.ForeColor = If(StepNumberIn = 1, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions2.Font = New Drawing.Font(LBL_Directions2_Body.Font.Name, LBL_Directions2_Body.Font.Size, If(StepNumberIn = 2, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions2, LBL_Directions2_Body, If(StepNumberIn = 2, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions2.ForeColor = If(StepNumberIn = 2, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions3a.Font = New Drawing.Font(LBL_Directions3_Body.Font.Name, LBL_Directions3_Body.Font.Size, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions3a, LBL_Directions3_Body, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions3a.ForeColor = If(StepNumberIn = 3, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions3b.Font = New Drawing.Font(LBL_Directions3_Body.Font.Name, LBL_Directions3_Body.Font.Size, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions3b, LBL_Directions3_Body, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions3b.ForeColor = If(StepNumberIn = 3, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions4.Font = New Drawing.Font(LBL_Directions4_Body.Font.Name, LBL_Directions4_Body.Font.Size, If(StepNumberIn = 4, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions4, LBL_Directions4_Body, If(StepNumberIn = 4, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions4.ForeColor = If(StepNumberIn = 4, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions5.Font = New Drawing.Font(LBL_Directions5_Body.Font.Name, LBL_Directions5_Body.Font.Size, If(StepNumberIn = 5, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions5, LBL_Directions5_Body, If(StepNumberIn = 5, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions5.ForeColor = If(StepNumberIn = 5, CurrentStepColorLabel, System.Drawing.Color.Blue)
 
         'Numbers beside the directions images and icon tray switch from enabled to disabled here.
@@ -1449,6 +1449,14 @@ Friend Class GlobalEdit_Junction_Form
 
         Call FlashCurrentStep()
     End Sub
+
+    Private Sub SetHeadingFont(Heading As Control, Body As Control, Style As FontStyle)
+        Dim OldFont As Drawing.Font = Heading.Font
+        Heading.Font = New Drawing.Font(Body.Font.Name, Body.Font.Size, Style)
+        ' A font inherited from the parent or shared with the body label is still in use elsewhere.
+        If OldFont IsNot Body.Font AndAlso (Heading.Parent Is Nothing OrElse OldFont IsNot Heading.Parent.Font) Then OldFont.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Image index order is 0 = 1, 1 = 2, 2 = 3a, 3 = 3b, 4 = 4, 5 = 5, matching the lookups in
     ''' Directions_SetupForNextStep. Each call appends, so the first six entries are the ones used.
