@@ -273,6 +273,7 @@ Partial Module Graphics
                     FORMgraphformat.Location = Cursor.Position
                     FORMgraphformat.SetSeries(Chart, GraphAnnotationData)
                     FORMgraphformat.ShowDialog()
+                    FORMgraphformat.Dispose()
                     ' ShowDialog blocks, so the properties are reapplied only after the dialog has
                     ' closed.
                     ApplyProperties()
