@@ -308,6 +308,7 @@ Partial Friend Class Graph_UC
         frmFormat.StartPosition = FormStartPosition.CenterScreen
         ' ShowDialog blocks until the format form is closed.
         frmFormat.ShowDialog()
+        frmFormat.Dispose()
 
     End Sub
 
