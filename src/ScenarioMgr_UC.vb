@@ -1668,7 +1668,7 @@ Friend Class ScenarioMgr_UC
     End Sub
 
     Private Sub Splitter1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Splitter1.Paint
-        e.Graphics.DrawLine(Pens.DarkGray, e.ClipRectangle.Left, e.ClipRectangle.Top, e.ClipRectangle.Width, e.ClipRectangle.Top)
+        e.Graphics.DrawLine(Pens.DarkGray, Splitter1.ClientRectangle.Left, Splitter1.ClientRectangle.Top, Splitter1.ClientRectangle.Width, Splitter1.ClientRectangle.Top)
     End Sub
 
     Private Sub ScenarioMgrControl_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave
