@@ -214,9 +214,9 @@ Partial Class Workspace_Form
 
     Private Sub Splitter_Undefined_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Splitter_Undefined.Paint
         'draw lines on either side of splitter for use on gray tool palette
-        e.Graphics.DrawLine(New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))), New Point(e.ClipRectangle.Location), New Point(e.ClipRectangle.Left, e.ClipRectangle.Bottom))
-        ' The right edge of ClipRectangle is exclusive, so the last visible column is Width - 1.
-        e.Graphics.DrawLine(New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))), New Point(e.ClipRectangle.Left + e.ClipRectangle.Width - 1, e.ClipRectangle.Top), New Point(e.ClipRectangle.Left + e.ClipRectangle.Width - 1, e.ClipRectangle.Bottom))
+        e.Graphics.DrawLine(New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))), New Point(Splitter_Undefined.ClientRectangle.Location), New Point(Splitter_Undefined.ClientRectangle.Left, Splitter_Undefined.ClientRectangle.Bottom))
+        ' The right edge of ClientRectangle is exclusive, so the last visible column is Width - 1.
+        e.Graphics.DrawLine(New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))), New Point(Splitter_Undefined.ClientRectangle.Left + Splitter_Undefined.ClientRectangle.Width - 1, Splitter_Undefined.ClientRectangle.Top), New Point(Splitter_Undefined.ClientRectangle.Left + Splitter_Undefined.ClientRectangle.Width - 1, Splitter_Undefined.ClientRectangle.Bottom))
     End Sub
 
     Private Sub ToolboxPipe_MouseLeave(sender As Object, e As System.EventArgs) Handles ToolboxPipe.MouseLeave
