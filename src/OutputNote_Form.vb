@@ -171,7 +171,7 @@ Public Class OutputNote_Form
     End Sub
 
     Private Sub pnlNote_Paint(sender As Object, e As PaintEventArgs) Handles pnlNote.Paint
-        e.Graphics.DrawImage(My.Resources.AFT16_SizingGrip, New Point(e.ClipRectangle.Width - 16, e.ClipRectangle.Height - 16))
+        e.Graphics.DrawImage(My.Resources.AFT16_SizingGrip, New Point(pnlNote.ClientRectangle.Width - 16, pnlNote.ClientRectangle.Height - 16))
     End Sub
     Private Sub mBackColor_Click(sender As Object, e As EventArgs) Handles mBackColor.Click
         Dim dlgColor As New ColorDialog
