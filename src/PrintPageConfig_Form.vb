@@ -108,17 +108,17 @@ Friend Class PrintPageConfig_Form
         Select Case config.BoxPosition
             Case Print_Form.BoxPositionEnum.Bottom
                 ' The preview keeps a 20 pixel margin on every side and reserves BoxHeight at the
-                ' bottom or top. For example, a 300 by 200 clip with height 100 at Top gives Y =
+                ' bottom or top. For example, a 300 by 200 panel with height 100 at Top gives Y =
                 ' 120 and height 60.
-                pBoundsBox = New Rectangle(e.ClipRectangle.X + 20, e.ClipRectangle.Y + 20, e.ClipRectangle.Width - 40, e.ClipRectangle.Height - 40 - config.BoxHeight)
+                pBoundsBox = New Rectangle(BottomPanel.ClientRectangle.X + 20, BottomPanel.ClientRectangle.Y + 20, BottomPanel.ClientRectangle.Width - 40, BottomPanel.ClientRectangle.Height - 40 - config.BoxHeight)
             Case Print_Form.BoxPositionEnum.Top
-                pBoundsBox = New Rectangle(e.ClipRectangle.X + 20, e.ClipRectangle.Y + 20 + config.BoxHeight, e.ClipRectangle.Width - 40, e.ClipRectangle.Height - 40 - config.BoxHeight)
+                pBoundsBox = New Rectangle(BottomPanel.ClientRectangle.X + 20, BottomPanel.ClientRectangle.Y + 20 + config.BoxHeight, BottomPanel.ClientRectangle.Width - 40, BottomPanel.ClientRectangle.Height - 40 - config.BoxHeight)
             Case Print_Form.BoxPositionEnum.None
-                pBoundsBox = New Rectangle(e.ClipRectangle.X + 20, e.ClipRectangle.Y + 20, e.ClipRectangle.Width - 40, e.ClipRectangle.Height - 40)
+                pBoundsBox = New Rectangle(BottomPanel.ClientRectangle.X + 20, BottomPanel.ClientRectangle.Y + 20, BottomPanel.ClientRectangle.Width - 40, BottomPanel.ClientRectangle.Height - 40)
         End Select
 
         'Get new PrintPageEventArgs 
-        Dim myPrintPageEventArgs As New Printing.PrintPageEventArgs(e.Graphics, pBoundsBox, e.ClipRectangle, PageSetup)
+        Dim myPrintPageEventArgs As New Printing.PrintPageEventArgs(e.Graphics, pBoundsBox, BottomPanel.ClientRectangle, PageSetup)
 
         config.PaintPage(myPrintPageEventArgs, 1, 1, 4, 4, 1)
 
