@@ -495,7 +495,7 @@ Partial Class Workspace_Form
             Dim displayString As String = itemKind.ToString & "          (" & papersizes(itemKind) & ")"
             Select Case e.State
                 Case DrawItemState.Selected, DrawItemState.HotLight
-                    e.Graphics.FillRectangle(New SolidBrush(SystemColors.Highlight), e.Bounds)
+                    e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
                     e.Graphics.DrawString(displayString, cmb_PrinterPaperSize.Font, Brushes.White, e.Bounds.Location)
                 Case Else
                     e.Graphics.FillRectangle(Brushes.White, e.Bounds)
