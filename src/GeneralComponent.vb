@@ -1237,7 +1237,7 @@ Friend Class GeneralComponent
                     ' Always five cells, for constants a to e; entries beyond NumCurveFitConsts
                     ' are written as 0.
                     For IDX = 0 To 4
-                        If IDX <= NumCurveFitConsts Then
+                        If IDX < NumCurveFitConsts Then
                             ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(IDX)))
                         Else
                             ClipSB.Append(vbTab & ToSTR(0))
@@ -1298,6 +1298,9 @@ Friend Class GeneralComponent
                     Next IDX
                     ClipSB.Append(vbTab & StrCCL)
                 End If
+
+            Case jctgencomplistItems.jctgencomplistCostDBDesc
+                ClipSB.Append(vbTab & JctCostDBDesc)
 
         End Select
 
@@ -1381,7 +1384,7 @@ Friend Class GeneralComponent
                     For IDX As Integer = 0 To 4
                         ' The index runs to 4 for five constants; entries beyond NumCurveFitConsts
                         ' show as 0.
-                        If IDX <= NumCurveFitConsts Then
+                        If IDX < NumCurveFitConsts Then
                             If IDX <> 0 Then LozzStr &= ", "
                             LozzStr &= ToSTR(mvarCurveFitConstant(IDX))
                         Else
