@@ -212,4 +212,77 @@ Public Class ModelFileTests
         Assert.That(JctObj(JctIndexFromTag(12)).Name, [Is].EqualTo("Tee South"))
     End Sub
 
+    ' Opens FilePath through File > Open, answering the open window with it.
+    Private Shared Function OpenFile(ByVal FilePath As String) As DialogLog
+        Return RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
+                              Function(F As Form)
+                                  If F.GetType().Name <> "DialogForm" Then Return False
+                                  AnswerFileDialog(F, FilePath)
+                                  Return True
+                              End Function)
+    End Function
+
+    ' Issue 68: a graph saved with the incremental search method (1) comes back from File > Open
+    ' with search method 1, not -1.
+    <Test>
+    Public Sub GraphSearchMethodRoundTrip()
+        BuildThreeJunctionModel()
+        Dim GS As New Graph_Cls
+        GS.Name = "System Curve"
+        GS.SearchMethod = 1
+        CurrentGraphSets.Add(GS)
+        Dim FilePath As String = Path.Combine(mFolder, "search method.aro")
+        Assert.That(SaveAs(FilePath).Failure, [Is].Null)
+
+        RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Assert.That(OpenFile(FilePath).Failure, [Is].Null)
+        Assert.That(CurrentGraphSets.Single(Function(G) G.Name = "System Curve").SearchMethod, [Is].EqualTo(1))
+    End Sub
+
+    ' Issue 68: eleven graph folders come back from File > Open in the order of their numbers
+    ' (folder 10 last, not before folder 2), and keep those numbers.
+    <Test>
+    Public Sub GraphFolderOrderRoundTrip()
+        BuildThreeJunctionModel()
+        For i As Integer = 1 To 10
+            Dim Folder As New CGraphGroup("Folder " & i)
+            Folder.Index = i
+            CurrentGraphGroups.Add(Folder.Name, Folder)
+        Next
+        Dim FilePath As String = Path.Combine(mFolder, "graph folders.aro")
+        Assert.That(SaveAs(FilePath).Failure, [Is].Null)
+
+        RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Assert.That(OpenFile(FilePath).Failure, [Is].Null)
+        Dim Shown = FORMMDI.GraphList.lst_Current.Nodes.Cast(Of TreeNode).Select(Function(N) N.Text).ToArray()
+        Assert.That(Shown, [Is].EqualTo({"My Graphs"}.Concat(Enumerable.Range(1, 10).Select(Function(i) "Folder " & i)).ToArray()))
+        Assert.That(CurrentGraphGroups("Folder 10").Index, [Is].EqualTo(10))
+    End Sub
+
+    ' Issue 68: the last graph of a folder moved down with Move Graph Item Down goes into the next
+    ' folder, and File > Save As and File > Open keep it there.
+    <Test>
+    Public Sub GraphMovedIntoTheNextFolderRoundTrip()
+        BuildThreeJunctionModel()
+        Dim Folder As New CGraphGroup("Folder 1")
+        Folder.Index = 1
+        CurrentGraphGroups.Add(Folder.Name, Folder)
+        Dim GS As New Graph_Cls
+        GS.Name = "Moved Graph"
+        CurrentGraphSets.Add(GS)
+        With FORMMDI.GraphList
+            .GraphStateLoadList()
+            .lst_Current.SelectedNode = FindTreeNodeByText(.lst_Current, "Moved Graph")
+            .SetCMList()
+        End With
+        FORMMDI.tb_gr_GraphMoveDown.PerformClick()
+        Assert.That(FORMMDI.GraphList.lst_Current.SelectedNode.Parent.Text, [Is].EqualTo("Folder 1"))
+        Dim FilePath As String = Path.Combine(mFolder, "moved graph.aro")
+        Assert.That(SaveAs(FilePath).Failure, [Is].Null)
+
+        RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Assert.That(OpenFile(FilePath).Failure, [Is].Null)
+        Assert.That(CurrentGraphSets.Single(Function(G) G.Name = "Moved Graph").Group, [Is].EqualTo("Folder 1"))
+    End Sub
+
 End Class

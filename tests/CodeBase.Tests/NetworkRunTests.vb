@@ -210,4 +210,50 @@ Public Class NetworkRunTests
                     [Is].EqualTo({0, 0, 1}).Within(0.0001))
     End Sub
 
+    ' Issue 68: a transient run timed in minutes (XTS, as above) of J1 100 psia -> P1 (1000 ft) -> J2
+    ' 90 psia, 0 to 0.05 min in steps of 1 s. On Graph Results' XTS page a user-specified time range
+    ' starts out as the run's own, 0 to 3 s (not its 3 s taken again as minutes, 180 s).
+    <Test>
+    Public Sub XTSUserTimeRangeStartsAsTheRunTimedInMinutes()
+        Api = NewAirModel()
+        Dim OldXTS = XTSEnabled
+        XTSEnabled = True
+        Try
+            AddAssignedPressure(Api, 1, 100, 200, "100")
+            AddAssignedPressure(Api, 2, 500, 200, "90")
+            AddPipe(Api, 1, 1, 2, "1000")
+            FORMMDI.tb_Analysis_Transient.PerformClick()
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_TransientControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    Dim UC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_TransientDurationUC_Fathom)().First()
+                    Assert.That(Change_ComboBox_ListIndex(UC.CMB_TimeUnits, "minutes"), [Is].True)
+                    UC.TXT_StartTime.Text = "0"
+                    UC.TXT_StopTime.Text = "0.05"
+                    Assert.That(Change_ComboBox_ListIndex(UC.CMB_TimeStepUnits, "seconds"), [Is].True)
+                    UC.TXT_TimeStepSize.Text = "1"
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            RunToCompletion("TransientMinutes")
+            Dim Range As String = Nothing
+            Log = RunWithDialogs(Sub()
+                                     FORMMDI.SetActiveForm(FormGraphTabber)
+                                     With FORMGraphData
+                                         .tab_Specs.SelectedTabPage = .tab_XTS
+                                         Assert.That(Change_ComboBox_ListIndex(.cmb_XTSXUnits, "seconds"), [Is].True)
+                                         .opt_XTSTimeRange_AllTimes.Checked = True
+                                         .opt_XTSTimeRange_UserSpecified.Checked = True
+                                         Range = .txt_XTSTimeRangeStart.Text & " to " & .txt_XTSTimeRangeStop.Text
+                                     End With
+                                 End Sub, Nothing)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Log.Messages, [Is].Empty)
+            Assert.That(Range, [Is].EqualTo("0 to 3"), "seconds")
+        Finally
+            XTSEnabled = OldXTS
+        End Try
+    End Sub
+
 End Class

@@ -171,4 +171,20 @@ Public Class PipeEditTests
         Assert.That(JctObj(1).Defined, [Is].True)
     End Sub
 
+    ' Issue 68 (Graph.vb): renumbering a pipe renames it in a stored transient pipe graph; an entry
+    ' with no tail does not take the tail of the entry before it.
+    <Test>
+    Public Sub RenumberedPipeKeepsTransientGraphEntries()
+        BuildOnePipeModel()
+        Dim Saved As New Graph_Cls With {.GraphType = GraphData_Form.formusageEnum.formusageTransientWHPipeData}
+        Saved.List1.AddRange({"AB000002_1", "AB000001"})
+        CurrentGraphSets.Add(Saved)
+        Try
+            Assert.That(RunWithDialogs(Sub() PipeObj(1).Number = 7).Messages, [Is].Empty)
+        Finally
+            CurrentGraphSets.Remove(Saved)
+        End Try
+        Assert.That(Saved.List1, [Is].EqualTo({"AB000002_1", "AB000007"}))
+    End Sub
+
 End Class

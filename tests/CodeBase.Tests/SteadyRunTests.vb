@@ -384,4 +384,87 @@ Public Class SteadyRunTests
         Assert.That(Inlet.Values(0), [Is].EqualTo(PipeOutput(AFTAPIParameters.APIParamPipeOutput.EnthalpyStaticInlet, "kJ/kg")).Within(0.5).Percent)
     End Sub
 
+    ' Issue 68 (Graph_UC.3.vb): on a pressure profile of P1 (0 to 1000 ft), junction labels at a
+    ' shared pipe position (300 ft) each get a line, and so does every label after them (600 ft).
+    <Test>
+    Public Sub ProfileGraphPlacesJunctionLabelsSharingAPosition()
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        Dim Graph = FORMGraph
+        Dim Profile As New DevExpress.XtraCharts.Series("Pressure Static", DevExpress.XtraCharts.ViewType.SwiftPlot)
+        Profile.Points.Add(New DevExpress.XtraCharts.SeriesPoint(0.0, 99.81))
+        Profile.Points.Add(New DevExpress.XtraCharts.SeriesPoint(1000.0, 89.79))
+        Graph.GRA_Data.Series.Add(Profile)
+        Try
+            Graph.JunctionLabels = New List(Of JunctionLabelData) From {
+                New JunctionLabelData("1", 300, 0, 0), New JunctionLabelData("2", 300, 0, 0), New JunctionLabelData("1", 600, 0, 0)}
+            Graph.AddJunctionLabels()
+            Assert.That(Graph.GraphAxisX.ConstantLines.Cast(Of DevExpress.XtraCharts.ConstantLine).Select(Function(L) L.LegendText), [Is].EqualTo({"J1", "J2", "J1"}))
+        Finally
+            Graph.GraphAxisX.ConstantLines.Clear()
+            Graph.GRA_Data.Series.Clear()
+            Graph.JunctionLabels.Clear()
+        End Try
+    End Sub
+
+    ' Issue 68 (Graph_UC.15.vb): Generation Details lists the graph's explanation one line a row,
+    ' its lines begun with vbCr as the curve explanations are, and a line break after them as
+    ' AppendLine writes it, with no stray line-feed.
+    <Test>
+    Public Sub GenerationDetailsListsEachLineOfTheExplanation()
+        StartBehindLicenceCheck()
+        Dim Explanation As New System.Text.StringBuilder
+        Explanation.Append(vbCr & "Number of Pumps in Composite Curve = 2")
+        Explanation.Append(vbCr & "Pump Relationship: Parallel")
+        Explanation.AppendLine()
+        Explanation.Append(vbCr & "PLOTTING SYSTEM CURVE" & vbCr)
+        Explanation.Append(vbCr & "Note that all Pumps below are set to Fixed Flows.")
+        FORMGraph.GenerationDetails = Explanation.ToString()
+        Dim Rows As String() = Nothing
+        Dim Log = RunWithDialogs(Sub() FORMGraph.tb_gr_GenerationDetails.PerformClick(),
+            Function(F As Form)
+                Dim Info = TryCast(F, General_Info_Form)
+                If Info Is Nothing Then Return False
+                Rows = Info.LST_Info.Items.Cast(Of AFTListItem)().Select(Function(I) I.Name).ToArray()
+                Info.Close()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Rows, [Is].EqualTo({"Number of Pumps in Composite Curve = 2", "Pump Relationship: Parallel", "", "PLOTTING SYSTEM CURVE", "", "Note that all Pumps below are set to Fixed Flows."}))
+    End Sub
+
+    ' Issue 68: a profile along two pipes that both point away from the middle junction (J2 -> P1 ->
+    ' J1, J2 -> P2 -> J3) with no flow, J1 and J3 both at 100 psia: the path runs through P1 against
+    ' its direction and on through P2, 1500 ft in all, and the graph is made.
+    <Test>
+    Public Sub ProfileGraphFollowsANoFlowPathAgainstAPipesDirection()
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 400, 200), [Is].Empty)
+        AddAssignedPressure(Api, 3, 700, 200, "100")
+        AddPipe(Api, 1, 2, 1, "1000")
+        AddPipe(Api, 2, 2, 3, "500")
+        Assert.That(Api.AFTAPISetJunctionCommonValue(2, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
+        RunToCompletion("NoFlowPath")
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_GraphResults.PerformClick()
+                                     With FORMGraphData.tvw_ProfileParameters
+                                         .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
+                                         .tvw_Params.FocusedColumn = .clParameter
+                                         .tvw_Params.ShowEditor()
+                                         Dim Editor = CType(.tvw_Params.ActiveEditor, ComboBox)
+                                         Editor.SelectedIndex = Editor.FindStringExact("Pressure Static")
+                                         .tvw_Params.CloseEditor()
+                                     End With
+                                     FORMGraphData.chklst_ProfilePipes.SetItemChecked(0, True)
+                                     FORMGraphData.chklst_ProfilePipes.SetItemChecked(1, True)
+                                     FORMGraphData.btn_Apply.PerformClick()
+                                 End Sub, Nothing)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Dim Profile = FORMGraph.GetGraphs().Single().GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series).Single()
+        Assert.That(Profile.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Max(Function(P) P.NumericalArgument), [Is].EqualTo(1500).Within(0.1).Percent)
+    End Sub
+
 End Class
