@@ -124,4 +124,18 @@ Public Class BatchRunTests
         Assert.That(FORMMDIControls.Enabled, [Is].True)
     End Sub
 
+    ' A batch exporting each scenario to its own sheet (mode 1) names the sheets from the scenario;
+    ' three scenarios with the same 30-character name get three different sheet names, the later
+    ' ones shortened by three characters and numbered.
+    <Test>
+    Public Sub BatchSheetsOfThreeScenariosWithOneLongNameAreNamedApart()
+        StartBehindLicenceCheck()
+        Dim Mgr As New ExcelExportManager
+        Mgr.BatchExportMode = 1
+        Assert.That(Mgr.SetupBatchRun(), [Is].True)
+        Dim Name As String = "Scenario With A Thirty Letters"
+        Dim Sheets = {Mgr.AddScenarioToTableOfContents(Name), Mgr.AddScenarioToTableOfContents(Name), Mgr.AddScenarioToTableOfContents(Name)}
+        Assert.That(Sheets, [Is].EqualTo({Name, Name.Substring(0, 27) & "(2)", Name.Substring(0, 27) & "(3)"}))
+    End Sub
+
 End Class

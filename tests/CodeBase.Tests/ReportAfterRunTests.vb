@@ -159,4 +159,19 @@ Public Class ReportAfterRunTests
         End Try
     End Sub
 
+    ' Visual Report settings recalled from a file (no parent scenario line) take the show flags
+    ' their VRShowOptions line holds: all 17 fields on a full line; a shorter, older line leaves
+    ' the later flags as they were.
+    <Test>
+    Public Sub RecalledVisualReportSettingsTakeTheLaterShowFlags()
+        StartBehindLicenceCheck()
+        Dim VR As New VisualPrefInfo
+        PutLinesStored(1, {"", "VRShowOptions"}, {"", "0,0,0,0,1,1,1,1,1,1,1,0,1,0,1,1,1"})
+        BuildVRControlData(-1, VR, "", "")
+        Assert.That({VR.ShowGrid, VR.ShowTime, VR.VRShowLinkedPipes, VR.ShowWkspcSymbols}, [Is].EqualTo({1, 1, 1, 1}))
+        PutLinesStored(1, {"", "VRShowOptions"}, {"", "0,0,0,0,1,1,1,1,1,1,1"})
+        BuildVRControlData(-1, VR, "", "")
+        Assert.That({VR.ShowGrid, VR.ShowWkspcSymbols}, [Is].EqualTo({1, 1}))
+    End Sub
+
 End Class

@@ -125,4 +125,22 @@ Public Class ScenarioTests
         Assert.That(ModelSavedFlag, [Is].EqualTo(ModelSaveFlagEnum.modelIsSaved))
     End Sub
 
+    ' Issue 68 (General_Table_Form): the compared tables' view (View Details) shows a table one
+    ' point longer than its grid's data rows whole, the grid grown to take the last point.
+    <Test>
+    Public Sub ComparedTableOnePointLongerThanTheGridIsShownWhole()
+        StartBehindLicenceCheck()
+        Dim Points As Integer = If(ParameterData.MaxDataPointsInTablesThisModel > 0, ParameterData.MaxDataPointsInTablesThisModel, 50) + 1
+        Dim Table As New RawDataSet
+        Table.HeaderColumnNames.AddRange({"Point", "Flow", "Head"})
+        For i = 1 To Points
+            Table.AddXYData(CSng(i), CSng(2 * i))
+        Next
+        Assert.That(Table.NumDataPoints, [Is].EqualTo(Points))
+        Using View As New General_Table_Form
+            View.ShowMultiTable(New List(Of RawDataSet) From {Table}, New List(Of String) From {"Base"}, New List(Of String()) From {New String() {}}, 0)
+            Assert.That({View.GRD_Data.TextMatrix(Points + 1, 1), View.GRD_Data.TextMatrix(Points + 1, 2)}, [Is].EqualTo({CStr(CSng(Points)), CStr(CSng(2 * Points))}))
+        End Using
+    End Sub
+
 End Class
