@@ -159,4 +159,19 @@ Public Class AnalysisSetupTests
         End Try
     End Sub
 
+    ' Issue 68 (Fluid.vb): the copy of the fluid section keeps a Bayer liquor project fluid (fluid
+    ' type 5) as it is, with its type and name.
+    <Test>
+    Public Sub FluidSectionCopyKeepsBayerLiquorFluid()
+        StartBehindLicenceCheck()
+        Dim Source As New ComponentData.SystemProperties
+        Source.NumberOfProjectFluids = 1
+        ReDim Source.ProjectFluid(1)
+        Source.ProjectFluid(1) = New Fluid With {.FluidName = "Bayer Liquor", .FluidType = 5}
+        Dim Copy As New ComponentData.SystemProperties
+        Copy.CopyMeFrom(Source, AnalysisSetup.Section.Fluid)
+        Assert.That(Copy.ProjectFluid(1).FluidType, [Is].EqualTo(5))
+        Assert.That(Copy.ProjectFluid(1).FluidName, [Is].EqualTo("Bayer Liquor"))
+    End Sub
+
 End Class

@@ -97,4 +97,22 @@ Public Class GoalSeekTests
         Assert.That(Uncaught, [Is].Null)
     End Sub
 
+    ' Issue 68 (GSCVariable.vb): a variable on J1's temperature (70 deg. F) bounded from 50 to 150
+    ' deg. F gives the solver bounds in deg. R, 509.67 and 609.67. The parameter is set by its
+    ' code GSC_TEMP, the one J1 reads its temperature units by.
+    <Test>
+    Public Sub TemperatureVariableBoundsReachSolverInRankine()
+        Dim Log = InSection(Of AS_GSCVariablesUC)("Variables",
+            Sub(UC)
+                UC.BTN_NewVariable.PerformClick()
+                UC.GRD_Variables.TextMatrix(1, 7) = "50"
+                UC.GRD_Variables.TextMatrix(1, 8) = "150"
+            End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        GSCManager.VariableObj(1).ParameterType = GSC_TEMP
+        GSCManager.SetupBoundsSolver()
+        Assert.That(GSCManager.VariableObj(1).BoundLowerSolver, [Is].EqualTo(509.67).Within(0.01))
+        Assert.That(GSCManager.VariableObj(1).BoundUpperSolver, [Is].EqualTo(609.67).Within(0.01))
+    End Sub
+
 End Class
