@@ -466,7 +466,7 @@ Partial Module FileIO_Mod
 
         ' When the copy loop ran to the end of the file, the section header is written here so
         ' that the preferences always follow one.
-        If INIFileRead.EndOfStream Then
+        If INIFileRead.EndOfStream AndAlso lineIn <> ComponentData.DatabaseObj(1).GetDBSectionHeader(6, False) Then
             INIFileWrite.WriteLine()
             INIFileWrite.WriteLine(ComponentData.DatabaseObj(1).GetDBSectionHeader(6, False))
         End If
@@ -488,7 +488,7 @@ Partial Module FileIO_Mod
             lineIn = INIFileRead.ReadLine
         Loop
         'Write the next section header
-        If Not INIFileRead.EndOfStream() Then
+        If Not String.IsNullOrEmpty(lineIn) AndAlso lineIn.Substring(0, 1) = "[" Then
 
             INIFileWrite.WriteLine(lineIn)
 
