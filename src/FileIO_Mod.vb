@@ -475,7 +475,7 @@ AfterInputError:
 
         ' If the whole file was read without finding the heading, a blank line and a new heading
         ' are appended so the graph settings still get their own section.
-        If oldfile.EndOfStream Then 'no control section found
+        If oldfile.EndOfStream AndAlso ToUpperAFT(FileString) <> SectionHeading Then 'no control section found
             newfile.WriteLine()
             newfile.WriteLine(SectionHeading)
         End If
@@ -493,7 +493,7 @@ AfterInputError:
         End While
 
         'copy rest of file
-        If Not oldfile.EndOfStream Then
+        If (Not String.IsNullOrEmpty(FileString)) AndAlso FileString.Substring(0, 1) = "[" Then
             ' The skip loop leaves the next section's heading in FileString, so it is written here
             ' before the remaining lines are copied.
             newfile.WriteLine(FileString) 'print the [SectionHeading] line

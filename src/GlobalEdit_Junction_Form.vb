@@ -406,6 +406,7 @@ Friend Class GlobalEdit_Junction_Form
             ' A fresh instance is shown here, while BTN_Cancel_Click closes the default instance.
             Dim result As DialogResult = FORMGlobalEditJctCommon.ShowDialog
             If result = System.Windows.Forms.DialogResult.Cancel Then CancelFlag = True
+            FORMGlobalEditJctCommon.Dispose()
         ElseIf OPT_JunctionTypes_Specific.Checked Then
             'If the selected junction list is not a list with all junctions, then show
             'the unique junction window.
@@ -1116,7 +1117,7 @@ Friend Class GlobalEdit_Junction_Form
     ''' <summary>
     ''' Rows with RowData 0 split the grid into runs. A run that contains a checked row has its
     ''' unchecked rows hidden and its checked rows shown. A run with none is collapsed at its first
-    ''' row. A checked row never ends a run.
+    ''' row. A checked row ends a run only when it is the last row.
     ''' </summary>
     Private Sub OPT_ShowGEParams_Selected_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_ShowGEParams_Selected.CheckedChanged
         If OPT_ShowGEParams_Selected.Checked = False Then Exit Sub
@@ -1138,6 +1139,10 @@ Friend Class GlobalEdit_Junction_Form
             For i = 1 To .Rows - 1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, i, 1, i, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
                     AreSelected = True
+                    If i = .Rows - 1 Then
+                        k = i
+                        HasRd0 = True
+                    End If
                 ElseIf .RowData(i) = 0 Or i = .Rows - 1 Then
                     If i = .Rows - 1 Then
                         k = i
@@ -1272,7 +1277,10 @@ Friend Class GlobalEdit_Junction_Form
         'Show the special window
         SelectSpecialForm.ShowDialog()
 
-        If FormWasCancelled(SelectSpecialForm) Then Exit Sub
+        If FormWasCancelled(SelectSpecialForm) Then
+            SelectSpecialForm.Dispose()
+            Exit Sub
+        End If
 
         ' The list is hidden while checks are set so it is not redrawn item by item.
         Me.LST_Junctions.Visible = False
@@ -1289,6 +1297,7 @@ Friend Class GlobalEdit_Junction_Form
             End If
         Next ItemIndex
         LST_Junctions.Visible = True
+        SelectSpecialForm.Dispose()
 
         If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.RENVEVIAListSelectedValue = 0 Then
             Me.LBL_JctCount.Text = CommonControls.BuildSelectedItemCountDescription(Me.LST_Junctions, MaxJctIndex, "Selected:")
@@ -1392,17 +1401,17 @@ Friend Class GlobalEdit_Junction_Form
 
         StepNumber = StepNumberIn
         'Step and direction label bolding and font colors are set here.
-        LBL_Directions1.Font = New Drawing.Font(LBL_Directions1_Body.Font.Name, LBL_Directions1_Body.Font.Size, If(StepNumberIn = 1, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions1, LBL_Directions1_Body, If(StepNumberIn = 1, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions1.ForeColor = If(StepNumberIn = 1, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions2.Font = New Drawing.Font(LBL_Directions2_Body.Font.Name, LBL_Directions2_Body.Font.Size, If(StepNumberIn = 2, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions2, LBL_Directions2_Body, If(StepNumberIn = 2, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions2.ForeColor = If(StepNumberIn = 2, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions3a.Font = New Drawing.Font(LBL_Directions3_Body.Font.Name, LBL_Directions3_Body.Font.Size, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions3a, LBL_Directions3_Body, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions3a.ForeColor = If(StepNumberIn = 3, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions3b.Font = New Drawing.Font(LBL_Directions3_Body.Font.Name, LBL_Directions3_Body.Font.Size, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions3b, LBL_Directions3_Body, If(StepNumberIn = 3, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions3b.ForeColor = If(StepNumberIn = 3, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions4.Font = New Drawing.Font(LBL_Directions4_Body.Font.Name, LBL_Directions4_Body.Font.Size, If(StepNumberIn = 4, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions4, LBL_Directions4_Body, If(StepNumberIn = 4, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions4.ForeColor = If(StepNumberIn = 4, CurrentStepColorLabel, System.Drawing.Color.Blue)
-        LBL_Directions5.Font = New Drawing.Font(LBL_Directions5_Body.Font.Name, LBL_Directions5_Body.Font.Size, If(StepNumberIn = 5, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
+        SetHeadingFont(LBL_Directions5, LBL_Directions5_Body, If(StepNumberIn = 5, FontStyle.Bold Or FontStyle.Underline, FontStyle.Regular))
         LBL_Directions5.ForeColor = If(StepNumberIn = 5, CurrentStepColorLabel, System.Drawing.Color.Blue)
 
         'Numbers beside the directions images and icon tray switch from enabled to disabled here.
@@ -1440,6 +1449,14 @@ Friend Class GlobalEdit_Junction_Form
 
         Call FlashCurrentStep()
     End Sub
+
+    Private Sub SetHeadingFont(Heading As Control, Body As Control, Style As FontStyle)
+        Dim OldFont As Drawing.Font = Heading.Font
+        Heading.Font = New Drawing.Font(Body.Font.Name, Body.Font.Size, Style)
+        ' A font inherited from the parent or shared with the body label is still in use elsewhere.
+        If OldFont IsNot Body.Font AndAlso (Heading.Parent Is Nothing OrElse OldFont IsNot Heading.Parent.Font) Then OldFont.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Image index order is 0 = 1, 1 = 2, 2 = 3a, 3 = 3b, 4 = 4, 5 = 5, matching the lookups in
     ''' Directions_SetupForNextStep. Each call appends, so the first six entries are the ones used.
@@ -1547,6 +1564,8 @@ Friend Class GlobalEdit_Junction_Form
 
         CMB_JunctionTypes.Enabled = False
         CMB_ExistingJunctions.Enabled = True
+
+        Call UpdateAppliedJcts()
 
         If CMB_ExistingJunctions.RENVEVIAListSelectedValue > 0 Then
             Dim JctCopyFrom As JunctionCommon
