@@ -41,8 +41,8 @@ Friend Module UndeclaredConstantsGuessed
 
     ' First used in AssignedPressure.vb.
     Friend Const GSC_PRESSURE As Integer = 0
-    Friend Const GSC_TEMP As Integer = 1
-    Friend Const GSC_ELEVATION As Integer = 2
+    Friend Const GSC_TEMP As Integer = 2 ' not a guess: an assigned pressure's variable 2 is its temperature (GetGSCVarText, Optimization_Mod.16.vb TemperatureSolver)
+    Friend Const GSC_ELEVATION As Integer = 1 ' not a guess: variable 1 is its elevation (GetGSCVarText, Optimization_Mod.16.vb JctElevation)
 
     ' First used in AssignedPressure_Form.3.vb.
     Friend Const copyjctotherdata As Integer = 0
