@@ -20,7 +20,7 @@ Public Class ImportExportTests
         mStartFolder = Environment.CurrentDirectory
         mFolder = Path.Combine(Path.GetTempPath(), "exchange-tests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(mFolder)
-        ' The file windows open in the current folder, and Mono's ends the program (a GDI+ error
+        ' The file windows open in the current folder, and Mono's file window ends the program (a GDI+ error
         ' painting its list) when that is the shared temp folder: they open in this one.
         Environment.CurrentDirectory = mFolder
     End Sub
@@ -200,7 +200,7 @@ Public Class ImportExportTests
     End Sub
 
     ' Pipe layout import of a network input file (EPANetFile): a valve whose ID is 100000 or
-    ' more is read like any other valve and placed between its two nodes.
+    ' more is read like any other valve: it is in the valve list and among the junctions as a valve.
     <Test>
     Public Sub EpanetFileReadKeepsAValveWithALargeId()
         StartProgram()

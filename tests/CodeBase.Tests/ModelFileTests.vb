@@ -27,6 +27,8 @@ Public Class ModelFileTests
         ' Later tests start from a new, saved model (File > New, which also drops this file's lock).
         ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
         RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        ' File > New leaves the old-model mark that a test may set, which a later save would act on.
+        Workspace_Layers_Module.IsOldModel = False
         Environment.CurrentDirectory = mStartFolder
         For Each FilePath As String In Directory.GetFiles(mFolder)
             File.Delete(FilePath)
@@ -80,6 +82,16 @@ Public Class ModelFileTests
                               End Function)
     End Function
 
+    ' Opens FilePath through File > Open, answering the open window with it.
+    Private Shared Function OpenFile(ByVal FilePath As String) As DialogLog
+        Return RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
+                              Function(F As Form)
+                                  If F.GetType().Name <> "DialogForm" Then Return False
+                                  AnswerFileDialog(F, FilePath)
+                                  Return True
+                              End Function)
+    End Function
+
     ' Issue 21: Save As → New → Open through the menu items brings the same model back, and the
     ' caption and the recent-file list show the saved file.
     <Test>
@@ -100,12 +112,7 @@ Public Class ModelFileTests
         Assert.That(MaxJctIndex + MaxPipeIndex, [Is].EqualTo(0))
         Assert.That(ScenarioMgr, [Is].Not.Null)
 
-        Log = RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
-                             Function(F As Form)
-                                 If F.GetType().Name <> "DialogForm" Then Return False
-                                 AnswerFileDialog(F, FilePath)
-                                 Return True
-                             End Function)
+        Log = OpenFile(FilePath)
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(Log.Messages, [Is].Empty)
         Assert.That(ModelSummary(), [Is].EqualTo(Before))
@@ -142,12 +149,7 @@ Public Class ModelFileTests
         Assert.That(File.ReadAllText(FilePath), Does.Contain("[DESIGN NOTEBOOK DATA]").And.Contain("Tee North moved east"))
 
         DesignNotebookObj.NotebookChangelog.Clear()
-        Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
-                                              Function(F As Form)
-                                                  If F.GetType().Name <> "DialogForm" Then Return False
-                                                  AnswerFileDialog(F, FilePath)
-                                                  Return True
-                                              End Function)
+        Dim Log As DialogLog = OpenFile(FilePath)
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(Log.Messages, [Is].Empty)
         Assert.That(DesignNotebookObj.NotebookChangelog(1), [Is].EqualTo(Tuple.Create("2026-12-16", "Tee North moved east")))
@@ -168,12 +170,7 @@ Public Class ModelFileTests
         Assert.That(SaveAs(FilePath).Failure, [Is].Null)
 
         RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
-        Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
-                                              Function(F As Form)
-                                                  If F.GetType().Name <> "DialogForm" Then Return False
-                                                  AnswerFileDialog(F, FilePath)
-                                                  Return True
-                                              End Function)
+        Dim Log As DialogLog = OpenFile(FilePath)
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(Log.Messages, [Is].Empty)
         Assert.That(JctObj(JctIndexFromTag(14)).JDeadEnd.JctCostDBDesc, [Is].EqualTo("Plant Costs"))
@@ -211,16 +208,6 @@ Public Class ModelFileTests
         Assert.That(ProjectPathName, [Is].EqualTo(FilePath))
         Assert.That(JctObj(JctIndexFromTag(12)).Name, [Is].EqualTo("Tee South"))
     End Sub
-
-    ' Opens FilePath through File > Open, answering the open window with it.
-    Private Shared Function OpenFile(ByVal FilePath As String) As DialogLog
-        Return RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
-                              Function(F As Form)
-                                  If F.GetType().Name <> "DialogForm" Then Return False
-                                  AnswerFileDialog(F, FilePath)
-                                  Return True
-                              End Function)
-    End Function
 
     ' Issue 68: a graph saved with the incremental search method (1) comes back from File > Open
     ' with search method 1, not -1.

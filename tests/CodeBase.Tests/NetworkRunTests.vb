@@ -15,16 +15,19 @@ Public Class NetworkRunTests
         NewModelClearingOutput()
     End Sub
 
-    ' Analysis > Transient, then Analysis > Transient Control: the run from 0 s to StopTime in steps of TimeStep.
-    Private Shared Sub SetTransientTimes(ByVal StopTime As String, ByVal TimeStep As String)
+    ' Analysis > Transient, then Analysis > Transient Control: the run from 0 to StopTime in steps of TimeStep,
+    ' in seconds unless other time and time-step units are given.
+    Private Shared Sub SetTransientTimes(ByVal StopTime As String, ByVal TimeStep As String, Optional ByVal TimeUnits As String = Nothing, Optional ByVal TimeStepUnits As String = Nothing)
         FORMMDI.tb_Analysis_Transient.PerformClick()
         Assert.That(FORMMDI.AnalysisType, [Is].EqualTo(analysisTypeEnum.analysisTypeTransientXTS))
         Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_TransientControl.PerformClick(),
             Function(F As Form)
                 If Not TypeOf F Is AnalysisSetup_Form Then Return False
                 Dim UC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_TransientDurationUC_Fathom)().First()
+                If TimeUnits IsNot Nothing Then Assert.That(Change_ComboBox_ListIndex(UC.CMB_TimeUnits, TimeUnits), [Is].True)
                 UC.TXT_StartTime.Text = "0"
                 UC.TXT_StopTime.Text = StopTime
+                If TimeStepUnits IsNot Nothing Then Assert.That(Change_ComboBox_ListIndex(UC.CMB_TimeStepUnits, TimeStepUnits), [Is].True)
                 UC.TXT_TimeStepSize.Text = TimeStep
                 CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
                 Return True
@@ -222,23 +225,10 @@ Public Class NetworkRunTests
             AddAssignedPressure(Api, 1, 100, 200, "100")
             AddAssignedPressure(Api, 2, 500, 200, "90")
             AddPipe(Api, 1, 1, 2, "1000")
-            FORMMDI.tb_Analysis_Transient.PerformClick()
-            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_TransientControl.PerformClick(),
-                Function(F As Form)
-                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
-                    Dim UC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_TransientDurationUC_Fathom)().First()
-                    Assert.That(Change_ComboBox_ListIndex(UC.CMB_TimeUnits, "minutes"), [Is].True)
-                    UC.TXT_StartTime.Text = "0"
-                    UC.TXT_StopTime.Text = "0.05"
-                    Assert.That(Change_ComboBox_ListIndex(UC.CMB_TimeStepUnits, "seconds"), [Is].True)
-                    UC.TXT_TimeStepSize.Text = "1"
-                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
-                    Return True
-                End Function)
-            Assert.That(Log.Failure, [Is].Null)
+            SetTransientTimes("0.05", "1", "minutes", "seconds")
             RunToCompletion("TransientMinutes")
             Dim Range As String = Nothing
-            Log = RunWithDialogs(Sub()
+            Dim Log = RunWithDialogs(Sub()
                                      FORMMDI.SetActiveForm(FormGraphTabber)
                                      With FORMGraphData
                                          .tab_Specs.SelectedTabPage = .tab_XTS

@@ -107,14 +107,15 @@ Public Class NumbersSeenByUseTests
 
 End Class
 
-''' <summary>Graph Results' profile of the run's first pipe, as SteadyRunTests draws it.</summary>
+''' <summary>Graph Results' profile of the run's first pipes, as SteadyRunTests draws it.</summary>
 Friend Module ProfileGraph
 
     ''' <summary>
     ''' Window > Graph Results, its Profile page, the parameter cell set to Parameter (and its
-    ''' Alerts cell checked when asked), P1 checked, Generate; returns the chart drawn.
+    ''' Alerts cell checked when asked), the first Pipes pipes checked (P1 alone unless told), Generate;
+    ''' returns the chart drawn.
     ''' </summary>
-    Friend Function ShowProfile(ByVal Parameter As String, ByVal Alerts As Boolean) As DevExpress.XtraCharts.ChartControl
+    Friend Function ShowProfile(ByVal Parameter As String, ByVal Alerts As Boolean, Optional ByVal Pipes As Integer = 1) As DevExpress.XtraCharts.ChartControl
         Dim Log = RunWithDialogs(Sub()
                                      FORMMDI.tb_Window_GraphResults.PerformClick()
                                      FORMGraphData.tab_Specs.SelectedTabPage = FORMGraphData.tab_Profile
@@ -127,7 +128,9 @@ Friend Module ProfileGraph
                                          .tvw_Params.CloseEditor()
                                          If Alerts Then .tvw_Params.Nodes(0).SetValue(.clDesignAlerts, True)
                                      End With
-                                     FORMGraphData.chklst_ProfilePipes.SetItemChecked(0, True)
+                                     For i As Integer = 0 To Pipes - 1
+                                         FORMGraphData.chklst_ProfilePipes.SetItemChecked(i, True)
+                                     Next
                                      FORMGraphData.btn_Apply.PerformClick()
                                  End Sub, Nothing)
         Assert.That(Log.Failure, [Is].Null)

@@ -447,23 +447,7 @@ Public Class SteadyRunTests
         AddPipe(Api, 2, 2, 3, "500")
         Assert.That(Api.AFTAPISetJunctionCommonValue(2, AFTAPIParameters.APIParamJunctionCommonInput.ElevIn, "0", "feet"), Does.Contain("<error>None</error>"))
         RunToCompletion("NoFlowPath")
-        Dim Log = RunWithDialogs(Sub()
-                                     FORMMDI.tb_Window_GraphResults.PerformClick()
-                                     With FORMGraphData.tvw_ProfileParameters
-                                         .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
-                                         .tvw_Params.FocusedColumn = .clParameter
-                                         .tvw_Params.ShowEditor()
-                                         Dim Editor = CType(.tvw_Params.ActiveEditor, ComboBox)
-                                         Editor.SelectedIndex = Editor.FindStringExact("Pressure Static")
-                                         .tvw_Params.CloseEditor()
-                                     End With
-                                     FORMGraphData.chklst_ProfilePipes.SetItemChecked(0, True)
-                                     FORMGraphData.chklst_ProfilePipes.SetItemChecked(1, True)
-                                     FORMGraphData.btn_Apply.PerformClick()
-                                 End Sub, Nothing)
-        Assert.That(Log.Failure, [Is].Null)
-        Assert.That(Log.Messages, [Is].Empty)
-        Dim Profile = FORMGraph.GetGraphs().Single().GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series).Single()
+        Dim Profile = ShowProfile("Pressure Static", False, 2).Series.Cast(Of DevExpress.XtraCharts.Series).Single()
         Assert.That(Profile.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Max(Function(P) P.NumericalArgument), [Is].EqualTo(1500).Within(0.1).Percent)
     End Sub
 
