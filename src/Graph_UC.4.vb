@@ -245,20 +245,20 @@ Partial Class Graph_UC
                                     If hitinf.HitObject.name = "temp" Then
                                     Else
                                         Dim aForm As New GraphAnnotation_Form
+                                        Dim editedLabel As TextAnnotation = Nothing
                                         Try
-                                            aForm.CurrentLabel = DirectCast(hitinf.HitObject, TextAnnotation)
+                                            editedLabel = DirectCast(hitinf.HitObject, TextAnnotation)
+                                            aForm.CurrentLabel = editedLabel
                                             ' Runtime moving is off while the edit dialog is open and
                                             ' is always set back to True afterwards.
-                                            aForm.CurrentLabel.RuntimeMoving = False
+                                            editedLabel.RuntimeMoving = False
                                             aForm.ShowDialog()
-                                            aForm.CurrentLabel.RuntimeMoving = True
                                         Finally
+                                            If editedLabel IsNot Nothing Then editedLabel.RuntimeMoving = True
                                             aForm.Dispose()
                                         End Try
                                     End If
                                 Catch ex As Exception
-                                    Dim failedLabel As TextAnnotation = TryCast(hitinf.HitObject, TextAnnotation)
-                                    If failedLabel IsNot Nothing Then failedLabel.RuntimeMoving = True
                                     MessageBox.Show(ex.Message)
                                 End Try
                             Case ChartHitTest.Legend
