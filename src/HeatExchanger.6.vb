@@ -76,10 +76,10 @@ Partial Friend Class HeatExchanger
                             'show points
                             Dim tempstr As String = ""
                             ' Five entries are always written, so the text length does not depend
-                            ' on the fit order. With NumCurveFitConsts = 2, constants 0, 1 and 2
-                            ' are shown, followed by "0, 0".
+                            ' on the fit order. With NumCurveFitConsts = 2, constants 0 and 1 are
+                            ' shown, followed by "0, 0, 0".
                             For k As Integer = 0 To 4
-                                If k <= NumCurveFitConsts Then
+                                If k < NumCurveFitConsts Then
                                     If k <> 0 Then tempstr &= ", "
                                     tempstr &= CommonStrings.ToSTR(mvarCurveFitConstant(k))
                                 Else

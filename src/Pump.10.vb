@@ -226,12 +226,12 @@ Partial Friend Class Pump
                 If PumpType = PumpTypeEnum.PumpTypeCurve And CurrentConfig > 0 AndAlso PumpCategory <> PumpCategoryEnum.CompressorMap Then
                     With mvarPumpConfig(CurrentConfig)
                         If .CurveFitType = CurveFitTypeEnum.cfEquation Then
-                            ' Always five cells. Constants up to index NumCurveFitConsts are
-                            ' written and the rest are padded with 0. For example,
-                            ' NumCurveFitConsts = 2 gives c0, c1, c2, 0, 0. This keeps the column
-                            ' count fixed for any curve order.
+                            ' Always five cells. The NumCurveFitConsts constants are written and
+                            ' the rest are padded with 0. For example, NumCurveFitConsts = 3
+                            ' gives c0, c1, c2, 0, 0. This keeps the column count fixed for any
+                            ' curve order.
                             For i = 0 To 4
-                                If i <= .NumCurveFitConsts Then
+                                If i < .NumCurveFitConsts Then
                                     ClipSB.Append(vbTab & ToSTR(.CurveFitConstant(i)))
                                 Else
                                     ClipSB.Append(vbTab & ToSTR(0))

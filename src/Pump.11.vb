@@ -196,12 +196,12 @@ Partial Friend Class Pump
                         If .CurveFitType = PumpCurveFitTypeEnum.Coefficients Then
                             Dim tempStr As String = ""
                             ' Always lists five coefficients, indices 0 to 4. NumCurveFitConsts is
-                            ' the highest index used, not a count, because the test is <=. Indices
-                            ' above it print "0". Example: NumCurveFitConsts = 2 with constants
-                            ' 1.5, -0.2, 0.01 gives "1.5, -0.2, 0.01, 0, 0".
+                            ' the count of constants; indices from it on print "0". Example:
+                            ' NumCurveFitConsts = 3 with constants 1.5, -0.2, 0.01 gives
+                            ' "1.5, -0.2, 0.01, 0, 0".
                             For PumpModCounter As Integer = 0 To 4
                                 If PumpModCounter <> 0 Then tempStr = tempStr & ", "
-                                If PumpModCounter <= .NumCurveFitConsts Then
+                                If PumpModCounter < .NumCurveFitConsts Then
                                     tempStr = tempStr & ToSTR(.CurveFitConstant(PumpModCounter))
                                 Else
                                     tempStr = tempStr & "0"

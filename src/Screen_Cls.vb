@@ -1621,7 +1621,7 @@ Friend Class Screen_Cls
                     ElseIf .CurveFitType = 1 Or .CurveFitType = -2 Then
                         For PointNum = 0 To 4
                             ' Padding with 0 keeps five columns whatever the constant count.
-                            If PointNum <= .NumCurveFitConsts Then
+                            If PointNum < .NumCurveFitConsts Then
                                 ClipSB.Append(vbTab & ToSTR(.mvarCurveFitConstant(PointNum)))
                             Else
                                 ClipSB.Append(vbTab & ToSTR(0))
@@ -1806,7 +1806,7 @@ Friend Class Screen_Cls
 
                     ' Always five values, padded with 0.
                     For PointNum = 0 To 4
-                        If PointNum <= NumCurveFitConsts Then
+                        If PointNum < NumCurveFitConsts Then
                             If PointNum <> 0 Then
                                 CoefficientString = CoefficientString & ", "
                             End If

@@ -355,14 +355,14 @@ Partial Friend Class Valve
                     ' fit type leaves the result as Nothing.
                     If CurveFitType = 1 Or CurveFitType = -2 Then
                         Dim Text As String = ""
-                        ' Always prints exactly five constants. Indices up to NumCurveFitConsts
+                        ' Always prints exactly five constants. Indices below NumCurveFitConsts
                         ' come from mvarCurveFitConstant, and the rest print as "0". With
-                        ' NumCurveFitConsts = 2 and stored constants 1.5, 0.2 and 0.01, the text
-                        ' holds those three values followed by "0, 0". The array must have at
-                        ' least Min(NumCurveFitConsts, 4) + 1 elements. A negative count prints
+                        ' NumCurveFitConsts = 2 and stored constants 1.5 and 0.2, the text
+                        ' holds those two values followed by "0, 0, 0". The array must have at
+                        ' least Min(NumCurveFitConsts, 5) elements. A count of 0 or less prints
                         ' five zeros.
                         For i = 0 To 4
-                            If i <= NumCurveFitConsts Then
+                            If i < NumCurveFitConsts Then
                                 If i <> 0 Then
                                     Text = Text & ", "
                                 End If

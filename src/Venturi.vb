@@ -1458,9 +1458,9 @@ Friend Class Venturi
                 If LossType <= 1 Then
                     ClipSB.Append(vbTab & vbTab & vbTab & vbTab & vbTab)
                 ElseIf CurveFitType = 1 Or CurveFitType = -2 Then
-                    ' Always five cells; indexes past NumCurveFitConsts show 0.
+                    ' Always five cells; indexes from NumCurveFitConsts on show 0.
                     For j = 0 To 4
-                        If j <= NumCurveFitConsts Then
+                        If j < NumCurveFitConsts Then
                             ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(j)))
                         Else
                             ClipSB.Append(vbTab & ToSTR(0))
@@ -1627,7 +1627,7 @@ Friend Class Venturi
 
                     NameString = ""
                     For j As Integer = 0 To 4
-                        If j <= NumCurveFitConsts Then
+                        If j < NumCurveFitConsts Then
                             If j <> 0 Then
                                 NameString = NameString & ", "
                             End If
