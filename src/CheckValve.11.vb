@@ -365,7 +365,7 @@ Partial Friend Class CheckValve
     End Property
 
     ''' <summary>
-    ''' Appends each carriage-return-separated entry of ErrorList to the property-definition lists
+    ''' Appends each vbCrLf-separated entry of ErrorList to the property-definition lists
     ''' with status 0. An empty ErrorList adds nothing and returns True. Any exception is swallowed
     ''' and the function returns False, keeping the entries already added.
     ''' </summary>
@@ -376,19 +376,19 @@ Partial Friend Class CheckValve
         Try
             If ErrorList.Length > 0 Then
                 'Add to check list
-                temp_str_array = ErrorList.Split(Chr(13))
+                temp_str_array = ErrorList.Split(New String() {vbCrLf}, StringSplitOptions.None)
 
-                ' The last piece after the final Chr(13) is skipped, so an entry without a
-                ' trailing carriage return is dropped.
+                ' The last piece after the final vbCrLf is skipped, so an entry without a
+                ' trailing vbCrLf is dropped.
                 For i As Integer = 0 To (temp_str_array.Count - 2)
-                    Dim entryText As String = temp_str_array(i).Substring(2)
+                    Dim entryText As String = Mid(temp_str_array(i), 3)
                     mvarNumPropDefs += 1
                     ' The arrays are used from index 1, so index 0 stays unused. The count is
                     ' raised before the resize, so the new index always exists.
                     ReDim Preserve mvarPropDefString(mvarNumPropDefs)
                     ReDim Preserve mvarPropDefStatus(mvarNumPropDefs)
                     ' The first two characters of each entry are dropped. An entry shorter than
-                    ' two characters throws, which ends the loop.
+                    ' three characters gives an empty string.
                     mvarPropDefString(mvarNumPropDefs) = entryText
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Next
