@@ -2,8 +2,6 @@ Imports Northwoods.Go
 
 Friend Class AFTView_Overview_UC
 
-    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
-
     Public Sub OVSelected(sender As Object, e As MouseEventArgs) Handles DiagramMap.MouseUp
         Dim d As AFTDiagram
 
@@ -37,15 +35,7 @@ Friend Class AFTView_Overview_UC
         AftTrackBar1.ColorElapsedInner = SystemColors.ControlDark
         AftTrackBar1.ColorElapsedOuter = SystemColors.ControlDark
         Using iconCopy As New Bitmap(My.Resources.aft16_Window_Details)
-            Dim hIcon As IntPtr = iconCopy.GetHicon()
-            Using tmpIcon As Icon = System.Drawing.Icon.FromHandle(hIcon)
-                Me.Icon = CType(tmpIcon.Clone(), Icon)
-            End Using
-            Try
-                DestroyIcon(hIcon)
-            Catch
-                ' No user32 under Mono: the handle stays, as it did before.
-            End Try
+            Me.Icon = IconFromBitmap(iconCopy)
         End Using
     End Sub
 

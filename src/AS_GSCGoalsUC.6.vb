@@ -216,7 +216,7 @@ Partial Friend Class AS_GSCGoalsUC
             ' setup max width of combo list so that it matches max text length
             If CMB_GoalEditor.Items.Count > 0 Then
                 Dim g As System.Drawing.Graphics = CMB_GoalEditor.CreateGraphics()
-                Dim sTemp As String, exceedsHeightFlag As Boolean, iTemp As Integer
+                Dim sTemp As String, iTemp As Integer
                 ' Resetting to 1 lets the width shrink to fit this list instead of keeping a wider
                 ' one from an earlier column. The padding is added once after the widest item is
                 ' found, so items 100 and 110 px wide, with a 17 px scroll bar and more items than
@@ -228,8 +228,7 @@ Partial Friend Class AS_GSCGoalsUC
                         CMB_GoalEditor.DropDownWidth = iTemp
                     End If
                 Next
-                exceedsHeightFlag = CMB_GoalEditor.Items.Count > CMB_GoalEditor.MaxDropDownItems
-                If exceedsHeightFlag Then CMB_GoalEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
+                If CMB_GoalEditor.Items.Count > CMB_GoalEditor.MaxDropDownItems Then CMB_GoalEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
                 g.Dispose()
             End If
         End If

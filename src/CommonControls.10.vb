@@ -126,6 +126,17 @@ Partial Module CommonControls
 
    End Sub
 
+   ''' <summary>
+   ''' Gives Heading the font name and size of Body in the given style. The old heading font is
+   ''' disposed unless it is Body's font or the font inherited from Heading's parent.
+   ''' </summary>
+   Friend Sub SetHeadingFont(Heading As Control, Body As Control, Style As FontStyle)
+      Dim OldFont As Drawing.Font = Heading.Font
+      Heading.Font = New Drawing.Font(Body.Font.Name, Body.Font.Size, Style)
+      ' A font inherited from the parent or shared with the body label is still in use elsewhere.
+      If OldFont IsNot Body.Font AndAlso (Heading.Parent Is Nothing OrElse OldFont IsNot Heading.Parent.Font) Then OldFont.Dispose()
+   End Sub
+
 #Region "Text Color"
    Friend Sub SetGridTextColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellcolor As Drawing.Color, ByVal row1 As Integer, ByVal col1 As Integer, _
                                ByVal row2 As Integer, ByVal col2 As Integer)

@@ -20,6 +20,24 @@ Partial Module CommonControls
     <DllImport("user32.dll", EntryPoint:="GetWindowTextW")>
     Friend Function GetWindowTextW(<[In]> ByVal hWnd As IntPtr, <Out, MarshalAs(UnmanagedType.LPWStr)> ByVal lpString As System.Text.StringBuilder, ByVal nMaxCount As Integer) As Integer
     End Function
+    <DllImport("user32.dll")>
+    Private Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+    ''' <summary>
+    ''' Returns an icon that owns its own copy of bmp's image. The HICON taken from bmp is freed
+    ''' here; bmp stays with the caller.
+    ''' </summary>
+    Friend Function IconFromBitmap(ByVal bmp As Bitmap) As Icon
+        Dim hIcon As IntPtr = bmp.GetHicon
+        Using tmpIcon As Icon = Icon.FromHandle(hIcon)
+            IconFromBitmap = CType(tmpIcon.Clone(), Icon)
+        End Using
+        Try
+            DestroyIcon(hIcon)
+        Catch
+            ' No user32 under Mono: the handle stays, as it did before.
+        End Try
+    End Function
 #End Region
 
 

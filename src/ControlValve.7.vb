@@ -161,18 +161,15 @@ Friend Partial Class ControlValve
                     If IsNumeric(mvarTransientData(i).XUnits) Or IsNumeric(mvarTransientData(i).YUnits(1)) Then ClearAllTransientData(i)
                 Next i
             End If  'CustomJctDataOnly = False
-        End If
-
-        ' For version 2 and later these geometric fields are read here, after the version-gated blocks.
-        If DataStringVersion >= 2 Then
-        GetSingleData(DataString, IPos, SepType, FullOpenXt, ErrFlag)
-        GetSingleData(DataString, IPos, SepType, FD, ErrFlag)
-        GetSingleData(DataString, IPos, SepType, FL, ErrFlag)
-        GetSingleData(DataString, IPos, SepType, TempVar, ErrFlag)
-        ID = TempVar   'need the setproperty here (ID is TempVar)
-        TempStr = "None"
-        GetStringData(DataString, IPos, SepType, TempStr, ErrFlag, True)
-        IDUnits = TempStr
+            ' The geometric fields are read last in the version 2 block.
+            GetSingleData(DataString, IPos, SepType, FullOpenXt, ErrFlag)
+            GetSingleData(DataString, IPos, SepType, FD, ErrFlag)
+            GetSingleData(DataString, IPos, SepType, FL, ErrFlag)
+            GetSingleData(DataString, IPos, SepType, TempVar, ErrFlag)
+            ID = TempVar   'need the setproperty here (ID is TempVar)
+            TempStr = "None"
+            GetStringData(DataString, IPos, SepType, TempStr, ErrFlag, True)
+            IDUnits = TempStr
         End If
 
         If DataStringVersion >= 3 Then

@@ -751,7 +751,6 @@ Friend Class CreateMixture_Form
             ' Indices are tried in turn until one gives a key not yet in the tree. MixIndex ends
             ' on that index, and the component keys below reuse it.
             Do
-                Err.Clear()
                 MixIndex = MixIndex + 1
                 MixKey = Fluid_Mod.MixKey(1, MixIndex)
             Loop While FluidUC.TVW_ProjectFluids.Nodes.ContainsKey(MixKey)

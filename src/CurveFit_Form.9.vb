@@ -281,12 +281,8 @@ Partial Friend Class CurveFit_Form
         Dim DiaCount As Integer = 0
         For J = 1 To ConfigIndex
             If mvarPumpConfig(J).RPM = mvarPumpConfig(ConfigIndex).RPM Then
-                If FirstIndex = 0 Then
-                    FirstIndex = J
-                    If mvarPumpConfig(J).ImpellerDia < 0.0! Or mvarPumpConfig(J).ImpellerDiaUnits = "None" Then DiaCount = 1
-                ElseIf mvarPumpConfig(J).ImpellerDia < 0.0! Or mvarPumpConfig(J).ImpellerDiaUnits = "None" Then
-                    DiaCount += 1
-                End If
+                If FirstIndex = 0 Then FirstIndex = J
+                If mvarPumpConfig(J).ImpellerDia < 0.0! Or mvarPumpConfig(J).ImpellerDiaUnits = "None" Then DiaCount += 1
             End If
         Next J
         If FirstIndex = ConfigIndex Then Return "Unspecified Dia"

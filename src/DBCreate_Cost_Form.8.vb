@@ -472,12 +472,6 @@ Partial Friend Class DBCreate_Cost_Form
             Exit Sub
         End If
 
-        ' Reached after No, after a successful save, or when no prompt was needed; pending
-        ' scale-table changes are no longer tracked.
-        If CostDBLoaded = True Then
-            ScaleTableGridChanged = False
-        End If
-
         CostDBSaved = True
 
         'Get selected database filename

@@ -428,8 +428,9 @@ ErrorPlaceAdd:
             FileClose(CreateUnit)
         End If
         If FluidObj.DBSourceNum > 0 Then UserLibPos = FluidObj.DBSourceNum
+        Dim TargetFile As String = If(UserLibPos > 0, ComponentData.DatabaseObj(UserLibPos).FileName, UserData_FileName)
         Dim ReadUnit As Integer = FreeFile()
-        FileOpen(ReadUnit, If(UserLibPos > 0, ComponentData.DatabaseObj(UserLibPos).FileName, UserData_FileName), OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        FileOpen(ReadUnit, TargetFile, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
         ' The section header is taken from database object 1 whichever library is being rewritten.
         ' Under Option Compare Text the comparison ignores case.
         While FluidName.Trim <> ComponentData.DatabaseObj(1).GetDBSectionHeader(1, False) And Not EOF(ReadUnit)
@@ -478,7 +479,7 @@ ErrorPlaceAdd:
         FileClose(FileUnit)
         FileClose(ReadUnit)
         'Replace file with new one
-        FileCopy(NewFileName, If(UserLibPos > 0, ComponentData.DatabaseObj(UserLibPos).FileName, UserData_FileName))
+        FileCopy(NewFileName, TargetFile)
         Kill(NewFileName)
         ' The backup runs only after the library file has been replaced, so it captures the file
         ' with the new fluid.

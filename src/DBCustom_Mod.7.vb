@@ -454,8 +454,9 @@ fferror:
         End If
         ' A source number already on the object overrides the user database index found above.
         If InsulationObj.DBSourceNum > 0 Then uDBIndex = InsulationObj.DBSourceNum
+        Dim TargetFile As String = If(uDBIndex > 0, DatabaseObj(uDBIndex).FileName, UserData_FileName)
         FileNum2 = FreeFile()
-        FileOpen(FileNum2, If(uDBIndex > 0, DatabaseObj(uDBIndex).FileName, UserData_FileName), OpenMode.Input, OpenAccess.Read)
+        FileOpen(FileNum2, TargetFile, OpenMode.Input, OpenAccess.Read)
 
 
         cLine = ""
@@ -520,7 +521,7 @@ fferror:
         FileClose(FileNum2)
 
         ' copy temp file to use file
-        FileCopy(TempFile, If(uDBIndex > 0, DatabaseObj(uDBIndex).FileName, UserData_FileName))
+        FileCopy(TempFile, TargetFile)
 
         ' kill temp file
         Kill(TempFile)

@@ -113,15 +113,12 @@ Friend Class DesignAlert
                                 If Workspace_Mod.SlurryMode = slurrymodeEnum.slurrymodeSettling Then
                                     ParamValToCheck = Value
                                 End If
-                            ' VB Select Case has no fall-through, so the Kelvin group does its
-                            ' own conversion.
                             Case ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Avg,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Max,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Max_W,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Min,
-                                ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Min_W
-                                ParamValToCheck = ConvertTemperature(Value, Units, "deg. R")
-                            Case ComponentData.PipeOutputParams_HeaderOnly.Temp_F_Avg,
+                                ComponentData.PipeOutputParams_HeaderOnly.Temp_K_Min_W,
+                                ComponentData.PipeOutputParams_HeaderOnly.Temp_F_Avg,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_F_Max,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_F_Max_W,
                                 ComponentData.PipeOutputParams_HeaderOnly.Temp_F_Min,
@@ -567,10 +564,6 @@ Friend Class DesignAlert
         Dim TempSingle As Single
         Dim TempErrFlag As Integer
 
-        ' Keeps the flag from before the units read, so a blank units field can be accepted
-        ' without error.
-        TempErrFlag = ErrFlag
-
         ModelFileRead_Mod.GetIntegerData(DataString, IPos, SepType, TempInteger, ErrFlag)
         Parameter = TempInteger
         ModelFileRead_Mod.GetIntegerData(DataString, IPos, SepType, TempInteger, ErrFlag)
@@ -578,6 +571,8 @@ Friend Class DesignAlert
         ModelFileRead_Mod.GetSingleData(DataString, IPos, SepType, TempSingle, ErrFlag)
         Value = TempSingle
         Dim TempString As String
+        ' Keeps the flag from before the units read, so a blank units field can be accepted
+        ' without error.
         TempErrFlag = ErrFlag
         ModelFileRead_Mod.GetStringData(DataString, IPos, SepType, TempString, ErrFlag, True) 'would like to be able
         'to prevent the blank units....doesn't exist with blank....

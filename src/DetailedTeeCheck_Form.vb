@@ -17,8 +17,7 @@ Public Class DetailedTeeCheck_Form
     Public Sub LoadData()
         Call FillTeeGrid()
         Dim JctIndex As Integer = JctIndexFromTag(CInteger(GRD_Tees.TextMatrix(GRD_Tees.Row, 0)))
-        Dim JctIndex_Main As Integer = JctIndex
-        PIC_Diagram.Image = GetArrangementDiagram(JctIndex_Main, JctObj(JctIndex_Main).JTeeWye.TYType)
+        PIC_Diagram.Image = GetArrangementDiagram(JctIndex, JctObj(JctIndex).JTeeWye.TYType)
     End Sub
     Public Sub FillTeeGrid()
         With GRD_Tees

@@ -1024,13 +1024,11 @@ NextF:
                     Else
                         key = s
                     End If
-                    Dim myfont As New Font(Font.FontFamily, Font.SizeInPoints, FontStyle.Bold)
                     Dim sKeySize As SizeF = TextRenderer.MeasureText(key, Font)
                     Dim sfmt As New StringFormat
                     sfmt.Trimming = StringTrimming.EllipsisCharacter
                     g.DrawString(key, Font, Brushes.Black, New RectangleF(Left + 2, y, Width - 3, sKeySize.Height), sfmt)
                     sfmt.Dispose()
-                    myfont.Dispose()
                     ' Row height comes from the key's measured height. The value pass uses the
                     ' same measure, so rows line up.
                     y += sKeySize.Height

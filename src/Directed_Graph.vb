@@ -7,9 +7,9 @@ Public Class DirectedDiagram
     Friend Visited As Boolean = False
 
     ''' <summary>
-    ''' Elevation arrives as an Integer; a fractional elevation is set on the Elevation field after construction.
+    ''' Elevation is in feet, stored as given (no rounding).
     ''' </summary>
-    Friend Sub New(ByVal NumberIn As Integer, ByVal ElevationIn As Integer)
+    Friend Sub New(ByVal NumberIn As Integer, ByVal ElevationIn As Single)
       Number = NumberIn
       Elevation = ElevationIn
     End Sub
@@ -74,7 +74,7 @@ Public Class DirectedDiagram
         End If
       End If
       ' The elevation is stored in feet as computed, without rounding.
-      JunctionsIn.Add(New DiagramJunction(JctObj(JctIndex).Number, 0) With {.Elevation = ElevationFt})
+      JunctionsIn.Add(New DiagramJunction(JctObj(JctIndex).Number, ElevationFt))
     Next
 
     For PipeIndex As Integer = 1 To MaxPipeIndex
@@ -111,7 +111,7 @@ Public Class DirectedDiagram
           ElevationFt = 0.0F
         End If
       End If
-      JunctionsIn.Add(New DiagramJunction(JctObj(JctIndex).Number, 0) With {.Elevation = ElevationFt})
+      JunctionsIn.Add(New DiagramJunction(JctObj(JctIndex).Number, ElevationFt))
     Next
 
     ' The two cut points get junction numbers Integer.MinValue and Integer.MaxValue, which never

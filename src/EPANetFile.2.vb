@@ -199,18 +199,17 @@ Partial Class EPANetFile
                                     lineItems(i) = lineItems(i).Trim
                                 Next
 
+                                ' If the last field starts with ";" and is longer than two
+                                ' characters, it becomes the name with its first character dropped.
+                                ' Example: ";Hydrant" gives "Hydrant". Any other last field
+                                ' falls back to "Junction " plus the ID.
+                                If lineItems(lineItems.Length - 1).Length > 2 AndAlso lineItems(lineItems.Length - 1).StartsWith(";") Then
+                                    jctname = lineItems(lineItems.Length - 1).Substring(1, lineItems(lineItems.Length - 1).Length - 1)
+                                Else
+                                    jctname = "Junction " & lineItems(0)
+                                End If
                                 'tests for an alpha character in the initial character
                                 If HasAlphaCharacters(lineItems(0)) Then
-                                    'unqiue jct name
-                                    If lineItems(lineItems.Length - 1).Length > 2 AndAlso lineItems(lineItems.Length - 1).StartsWith(";") Then
-                                        ' If the last field starts with ";" and is longer than two
-                                        ' characters, it becomes the name with its first character dropped.
-                                        ' Example: ";Hydrant" gives "Hydrant". A field of one or
-                                        ' two characters falls back to "Junction " plus the ID.
-                                        jctname = lineItems(lineItems.Length - 1).Substring(1, lineItems(lineItems.Length - 1).Length - 1)
-                                    Else
-                                        jctname = "Junction " & lineItems(0)
-                                    End If
                                     'this junction needs to be converted to numeric format
 
                                     m = jctList(lineItems(0))
@@ -221,23 +220,12 @@ Partial Class EPANetFile
                                     EPAInfo.AddJct(jctname, m, CDbl(lineItems(1)), CDbl(If(lineItems(2).StartsWith(";"), 0.0, lineItems(2))), 0, lineItems(0))
                                 Else
                                     If CDouble(lineItems(0)) >= 100000 Then
-                                        'unqiue jct name
-                                        If lineItems(lineItems.Length - 1).Length > 2 AndAlso lineItems(lineItems.Length - 1).StartsWith(";") Then
-                                            jctname = lineItems(lineItems.Length - 1).Substring(1, lineItems(lineItems.Length - 1).Length - 1)
-                                        Else
-                                            jctname = "Junction " & lineItems(0)
-                                        End If
                                         'this junction needs to be converted to numeric format
 
                                         m = jctList(lineItems(0))
                                         EPAInfo.AddJct(jctname, m, CDbl(lineItems(1)), CDbl(If(lineItems(2).StartsWith(";"), 0.0, lineItems(2))), 0,
                                                        lineItems(0))
                                     Else
-                                        If lineItems(lineItems.Length - 1).Length > 2 AndAlso lineItems(lineItems.Length - 1).StartsWith(";") Then
-                                            jctname = lineItems(lineItems.Length - 1).Substring(1, lineItems(lineItems.Length - 1).Length - 1)
-                                        Else
-                                            jctname = "Junction " & lineItems(0)
-                                        End If
                                         ' IDs below 100000 are used directly as the internal
                                         ' number. Converting with CDouble first lets a value such
                                         ' as "12.0" convert.
@@ -635,8 +623,8 @@ Partial Class EPANetFile
                                     End If
                                 End If
 
-                                'tests for an alpha character in the initial character
-                                If HasAlphaCharacters(lineItems(0)) Then
+                                'an alpha ID, or a numeric ID of 100000 or more (OrElse keeps CDouble off alpha IDs)
+                                If HasAlphaCharacters(lineItems(0)) OrElse CDouble(lineItems(0)) >= 100000 Then
                                     'this valve needs to be converted to numeric format
 
                                     EPAInfo.AddValve(n, CInt(Val(pipeNode1)), CInt(Val(pipeNode2)), Val(lineItems(3)), Val(lineItems(5)), valveType, lineItems(0),
@@ -648,23 +636,11 @@ Partial Class EPANetFile
                                     End If
                                     n = n + 1
                                 Else
-                                    If CDouble(lineItems(0)) >= 100000 Then
-                                        'this valve needs to be converted to numeric format
-
-                                        EPAInfo.AddValve(n, CInt(Val(pipeNode1)), CInt(Val(pipeNode2)), Val(lineItems(3)), Val(lineItems(5)), valveType, lineItems(0),
-                                                    lineItems(1), lineItems(2))
-                                        If Not jctList.ContainsKey(lineItems(0)) Then
-                                            jctList.Add(lineItems(0), n)
-                                        End If
-                                        n = n + 1
-
-                                    Else
-                                        ' The setting and the sixth field go through Val, which
-                                        ' reads the leading number and gives 0 for text, so these
-                                        ' fields do not throw.
-                                        EPAInfo.AddValve(CInt(lineItems(0)), pipeNode1, pipeNode2, Val(lineItems(3)), Val(lineItems(5)), valveType, lineItems(0),
-                                                   lineItems(1), lineItems(2))
-                                    End If
+                                    ' The setting and the sixth field go through Val, which
+                                    ' reads the leading number and gives 0 for text, so these
+                                    ' fields do not throw.
+                                    EPAInfo.AddValve(CInt(lineItems(0)), pipeNode1, pipeNode2, Val(lineItems(3)), Val(lineItems(5)), valveType, lineItems(0),
+                                               lineItems(1), lineItems(2))
                                 End If
 
 

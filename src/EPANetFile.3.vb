@@ -262,17 +262,21 @@ Partial Class EPANetFile
                     ElseIf junc.JctType = 10 Then
                         AddUpstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
                         Pipe_Dia_in = Round(PipeObj(junc.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(junc.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
-                        If PipeObj(junc.GetUpstreamPipeIndex(False)).RoughnessType = pipeFrictionType.AbsoluteSetting Then Pipe_Rough = Round(PipeObj(junc.GetUpstreamPipeIndex(False)).Roughness * Convert_To_Feet(PipeObj(junc.GetUpstreamPipeIndex(False)).RoughnessUnits), 4) Else Pipe_Rough = PipeObj(junc.GetUpstreamPipeIndex(False)).Roughness
+                        Dim UpP As Pipe_Cls = PipeObj(junc.GetUpstreamPipeIndex(False))
+                        If UpP.RoughnessType = pipeFrictionType.AbsoluteSetting Then 'If roughness type is absolute
+                            Pipe_Rough = Round(UpP.Roughness * Convert_To_Feet(UpP.RoughnessUnits), 4)
+                        Else
+                            Pipe_Rough = UpP.Roughness
+                        End If
                         Pipe_Loss = PipeObj(junc.GetUpstreamPipeIndex(False)).Losses 'Localized losses
                         If JctObj(PipeObj(junc.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then ' If there is a downstream bookend
                             ' A check valve becomes a 1 ft pipe with status CV, using the
                             ' upstream pipe's diameter, roughness and losses.
                             export.AddPipe(EPAPipeNumber, JctObj(PipeObj(junc.GetUpstreamPipeIndex(False)).UpstreamJctIndex).Number, JctObj(PipeObj(junc.GetDownstreamPipeIndex).DownstreamJctIndex).Number, 1, Pipe_Dia_in, Pipe_Rough, Pipe_Loss, EPA_PipeStatus.CV, False, False, "", "", "", "")
-                            EPAPipeNumber += 1
                         Else
                             export.AddPipe(EPAPipeNumber, nxtAvailPipeNumber - 1, nxtAvailPipeNumber, 1, Pipe_Dia_in, Pipe_Rough, Pipe_Loss, EPA_PipeStatus.CV, False, False, "", "", "", "")
-                            EPAPipeNumber += 1
                         End If
+                        EPAPipeNumber += 1
                         AddDownstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
 
                     ElseIf junc.JctType = 21 Then

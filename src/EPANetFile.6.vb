@@ -334,9 +334,10 @@ Partial Friend Class EPANetFile
                 Next j
             Next i
 
-            ' Each pass dequeues removePipeValues exactly once, in every branch. This keeps each
+            ' Each pass dequeues removePipeValues exactly once. This keeps each
             ' kept name paired with its removed coordinate.
             For Each c As EPA_Coordinate In removeJcts
+                Dim keptName As String = CStr(removePipeValues.Dequeue) 'name of the kept junction at this point
                 Dim removePipeNum As Integer = -1 'this is the index of the pipe whose up/down stream values need to be set with removal of junction
                 ' Only one pipe is repointed: the lowest-index pipe naming this junction upstream,
                 ' or failing that, downstream. Any other pipe still attached to the removed
@@ -350,14 +351,13 @@ Partial Friend Class EPANetFile
                     pipeDir = "down"
                 End If
                 If removePipeNum = 0 Then 'no pipe names this junction, so no pipe is repointed
-                    removePipeValues.Dequeue()
                 ElseIf pipeDir = "up" Then ' set the correct pipe properties
                     ' The kept coordinate's Name is looked up as a junction NameInFile, so the two
                     ' names must agree. If they do not, FindJctFromNameInFile returns Nothing and
                     ' reading .Number throws.
-                    pipes(removePipeNum).UpstreamNumber = FindJctFromNameInFile(CStr(removePipeValues.Dequeue)).Number 'Set upstream value (Node1) using name of the remaining junction based on removed junction's pipe number with name in file
+                    pipes(removePipeNum).UpstreamNumber = FindJctFromNameInFile(keptName).Number 'Set upstream value (Node1) using name of the remaining junction based on removed junction's pipe number with name in file
                 Else
-                    pipes(removePipeNum).DownstreamNumber = FindJctFromNameInFile(CStr(removePipeValues.Dequeue)).Number 'Set downstream value (Node2) using name of the remaining junction based on removed junction's pipe number with name in file
+                    pipes(removePipeNum).DownstreamNumber = FindJctFromNameInFile(keptName).Number 'Set downstream value (Node2) using name of the remaining junction based on removed junction's pipe number with name in file
                 End If
                 RemoveCommonJctUsingName(c.Name) 'Removes jct from common jct (allJcts) array
                 RemoveCoordUsingName(c.Name) 'Remove the coordinate 

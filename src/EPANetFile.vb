@@ -17,7 +17,7 @@ Partial Friend Class EPANetFile
         Dim lines As Integer
         Dim fid As Integer = FreeFile()
         Try
-            lines = System.IO.File.ReadAllLines(path).Length.ToString
+            lines = System.IO.File.ReadAllLines(path).Length
             FileOpen(fid, path, OpenMode.Input)
         Catch ex As Exception
             ShowMessage("Import Error: the chosen file does not exist.", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)

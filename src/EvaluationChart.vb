@@ -92,8 +92,8 @@ Partial Module CommonRootFinders
         End Property
 
         ''' <summary>
-        ''' The result is clamped to include zero, so the red failure points at y=0 always fall
-        ''' inside the axis. A NaN objective never wins a comparison.
+        ''' The running max starts at 0, so the result is never below zero and the red failure
+        ''' points at y=0 always fall inside the axis. A NaN objective never wins a comparison.
         ''' </summary>
         Private ReadOnly Property MaxObjEval() As Double
             Get
@@ -103,7 +103,7 @@ Partial Module CommonRootFinders
                     If Rec(1) > MaxObj Then MaxObj = Rec(1)
                 Next
 
-                Return Math.Max(0, MaxObj)
+                Return MaxObj
 
             End Get
         End Property
@@ -116,8 +116,8 @@ Partial Module CommonRootFinders
                     If Rec(1) < MinObj Then MinObj = Rec(1)
                 Next
 
-                ' This is clamped to zero for the same reason as MaxObjEval.
-                Return Math.Min(0, MinObj)
+                ' The running min starts at 0 for the same reason as in MaxObjEval.
+                Return MinObj
             End Get
         End Property
 

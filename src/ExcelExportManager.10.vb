@@ -726,11 +726,10 @@ Partial Friend Class ExcelExportManager
                         If UnshownTotalCost = 0.0! Then CheckParameter = False
                      End If
                      If CheckParameter = True Then
-                        ' The label is written once per block, on the first term, and takes a
-                        ' row of its own.
-                        If ExportItem.ExcelHeader = False And CostTermsListIndex = 0 And Not ComponentData.OutputData.ShowSubTotalsOnly Then RowCount += 1
+                        ' The first term of a block takes a row of its own. With ExcelHeader the label is
+                        ' written on it.
+                        If CostTermsListIndex = 0 And Not ComponentData.OutputData.ShowSubTotalsOnly Then RowCount += 1
                         If ExportItem.ExcelHeader And CostTermsListIndex = 0 And Not ComponentData.OutputData.ShowSubTotalsOnly Then
-                           RowCount += 1
                            'add total label above TOTAL column
                            ItemString = UnshownString
                            Dim UnshownLabelRow As Integer = MinStartingRow - 1 + ExcelHeadDiff + HeadDiff + RowCount
@@ -891,14 +890,12 @@ Partial Friend Class ExcelExportManager
       ' Items at optimization level 3 or above feed this row.
       If RunningUnshownOptCostTotal > 0.0 Then
          CostTotalRowCount += 1
-         Dim TotalValueColumn As Integer = CostTotalColumnCount
-         CostTotalColumnCount = 1
 
-         ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).Value2 = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Unshown", "", "", "", "", "", "") & " " &
+         ExcelWorksheet.Cells(CostTotalRowCount, 1).Value2 = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Unshown", "", "", "", "", "", "") & " " &
          LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Items In Sizing", "", "", "", "", "", "")
 
-         ExcelWorksheet.Cells(CostTotalRowCount, TotalValueColumn).Value2 = RunningUnshownOptCostTotal
-         ExcelWorksheet.Cells(CostTotalRowCount, TotalValueColumn).NumberFormat = SubTotalNumDecimal
+         ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).Value2 = RunningUnshownOptCostTotal
+         ExcelWorksheet.Cells(CostTotalRowCount, CostTotalColumnCount).NumberFormat = SubTotalNumDecimal
       End If
 
       'Adds Text on the next line

@@ -580,25 +580,10 @@ Partial Friend Class ExcelExportManager
 
                         ' Values at or below the special-flag threshold are markers, not results.
                         ' A NaN also takes this branch, because the comparison is False.
-                        If Not (Dvalue > GetSpecialOutputFlags(0, True)) Then
-                            ' If a replacement value can be calculated, it is scaled. Otherwise
-                            ' the marker's text is written in place of a number.
-                            If CalculateSingleExcelExportValue(ExportItem.SourceObjectType, OutputTagList.Values(jrow), ParamIDList(L), UnitsList(L), StartWithTagOrIndex, Dvalue) Then
-                                If IsPressGauge Then
-                                    If Not IsPressAbsolute(UnitsList(L)) Then
-                                        refPOut = SystemData.PAmbientPSIA
-                                    Else
-                                        refPOut = 0
-                                    End If
-                                    Dvalue = ConvertPressure(Dvalue, "", UnitsList(L), refPOut)
-                                ElseIf IsTempGauge Then
-                                    Dvalue = ConvertTemperature(Dvalue, "", UnitsList(L))
-                                Else
-                                    Dvalue = Dvalue * MultFactor
-                                End If
-                            Else
-                                SpecialText = GetSpecialOutputText(Dvalue)
-                            End If
+                        ' If a replacement value can be calculated, it is scaled below like any
+                        ' other value. Otherwise the marker's text is written in place of a number.
+                        If Not (Dvalue > GetSpecialOutputFlags(0, True)) AndAlso Not CalculateSingleExcelExportValue(ExportItem.SourceObjectType, OutputTagList.Values(jrow), ParamIDList(L), UnitsList(L), StartWithTagOrIndex, Dvalue) Then
+                            SpecialText = GetSpecialOutputText(Dvalue)
                         ElseIf IsPressGauge Then
                             'check if absolute check is needed
                             If Not IsPressAbsolute(UnitsList(L)) Then

@@ -132,9 +132,7 @@ Partial Friend Class ExcelExportManager
                     ' values from that set. Otherwise the graph switches to an X/Y column pair per
                     ' series, and the check stops for the remaining series. A later series must
                     ' also have as many points as the first.
-                    Dim PointCount As Integer = 0
                     For Each Coordinate As KeyValuePair(Of Integer, PointF) In series
-                        PointCount += 1
                         Dim xKey As Integer = Coordinate.Key
                         Dim xCoordinate As PointF = Coordinate.Value
                         If CBool(XIndexList) Then
@@ -146,7 +144,7 @@ Partial Friend Class ExcelExportManager
                             ListOfXValues.Add(xCoordinate.X)
                         End If
                     Next
-                    If CBool(XIndexList) AndAlso ExportItemIsIdentical AndAlso PointCount <> ListOfXValues.Count Then
+                    If CBool(XIndexList) AndAlso ExportItemIsIdentical AndAlso series.Count <> ListOfXValues.Count Then
                         ExportItemIsIdentical = False
                     End If
                     XIndexList = True

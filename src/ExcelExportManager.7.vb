@@ -252,8 +252,8 @@ Partial Friend Class ExcelExportManager
             OutList.Add("None")
         Else
             Dim Line As String = GlobalDeclarations.FORMOutput.LST_GeneralOutput.Items(Idx)
-            ' Copies from the heading line down to the first empty line. For example, heading,
-            ' "LibA", "LibB", "" returns three lines: the heading, LibA and LibB.
+            ' Copies from the heading line down to the first empty line or the end of the list.
+            ' For example, heading, "LibA", "LibB", "" returns three lines: the heading, LibA and LibB.
             While Line <> ""
                 OutList.Add(Line)
                 Idx = Idx + 1

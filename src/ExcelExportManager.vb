@@ -113,12 +113,13 @@ Partial Friend Class ExcelExportManager
     Select Case BatchExportMode
       Case 0
       Case 1
-        ' This counts existing sheet names that contain FixedName anywhere (or, for a name longer
-        ' than 28 characters, its first Length - 3 characters), not only exact
-        ' matches, so the suffix number is that count plus one.
+        ' BaseName is FixedName, or for a name longer than 28 characters its first Length - 3
+        ' characters. This counts existing sheet names that contain BaseName anywhere, not only
+        ' exact matches, so the suffix number is that count plus one.
+        Dim BaseName As String = If(FixedName.Length > 28, FixedName.Substring(0, FixedName.Length - 3), FixedName)
         Dim MatchCount As Integer = 0
         For Each ContentsItem As Tuple(Of String, String) In TableOfContentsList
-          If ContentsItem.Item2.ToString().Contains(If(FixedName.Length > 28, FixedName.Substring(0, FixedName.Length - 3), FixedName)) Then MatchCount += 1
+          If ContentsItem.Item2.ToString().Contains(BaseName) Then MatchCount += 1
         Next
         Dim NewContentsItem As Tuple(Of String, String)
         If MatchCount = 0 Then
@@ -126,11 +127,7 @@ Partial Friend Class ExcelExportManager
         Else
           ' This keeps a renamed sheet within Excel's 31-character limit. For example, a
           ' 30-character name loses 3 characters and gains "(2)", staying at 30.
-          If FixedName.Length > 28 Then
-            FixedName = FixedName.Substring(0, FixedName.Length - 3) & "(" & CStr(MatchCount + 1) & ")"
-          Else
-            FixedName = FixedName & "(" & CStr(MatchCount + 1) & ")"
-          End If
+          FixedName = BaseName & "(" & CStr(MatchCount + 1) & ")"
           NewContentsItem = New Tuple(Of String, String)(ComponentData.ScenarioMgr.ActiveScenario.FullPath, FixedName)
         End If
         TableOfContentsList.Add(NewContentsItem)
@@ -310,11 +307,11 @@ Partial Friend Class ExcelExportManager
         Next
         ' The user's file location is saved here and restored in FinalizeBatchRun.
         BatchFileLocation = FileLocationType
-        If AllOnSameSheet Then FileLocationType = 1
         If Not AllOnSameSheet Then
           Common_Mod.ShowMessage("For this option, you need to change your Excel Export Manager to export all items to the same sheet.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
           SetupOK = False
         Else
+          FileLocationType = 1
           SetupOK = True
         End If
       Case 2

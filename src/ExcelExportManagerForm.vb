@@ -238,8 +238,9 @@ Partial Friend Class ExcelExportManager_Form
                     EEMItemIndex += 1
                     Dim StartCellNotA1 As String = GRD_ExportObjs.TextMatrix(Row, ExcelExportManager_Form.grdExportObjsColEnum.grdExportObjsColExcelStartCell)
                     Dim EndCellNotA1 As String = GRD_ExportObjs.TextMatrix(Row, ExcelExportManager_Form.grdExportObjsColEnum.grdExportObjsColexcelEndCell)
+                    Dim SheetCells As CellsUsed = Nothing
 
-                    If ExcelExportManager.CellIsValid(StartCellNotA1) AndAlso ExcelExportManager.CellIsValid(EndCellNotA1) AndAlso CellsUsedList.ContainsKey(GRD_ExportObjs.TextMatrix(Row, ExcelExportManager_Form.grdExportObjsColEnum.grdExportObjsColExcelSheet)) Then
+                    If ExcelExportManager.CellIsValid(StartCellNotA1) AndAlso ExcelExportManager.CellIsValid(EndCellNotA1) AndAlso CellsUsedList.TryGetValue(GRD_ExportObjs.TextMatrix(Row, ExcelExportManager_Form.grdExportObjsColEnum.grdExportObjsColExcelSheet), SheetCells) Then
 
                         ConvertExcelCellReferenceToRC(StartCellNotA1, StartRow, StartCol, NotNeeded)
                         ConvertExcelCellReferenceToRC(EndCellNotA1, EndRow, EndCol, NotNeeded)
@@ -250,9 +251,8 @@ Partial Friend Class ExcelExportManager_Form
                             For ColToColor As Integer = StartCol To EndCol
                                 'For each valid cell for this "show method" associate all relevant export items
                                 CellA1 = BuildExcelA1String(RowToColor, ColToColor)
-                                ' The sheet name in this row picks which sheet's cell map records
-                                ' the cell.
-                                CellsUsedList.Item(GRD_ExportObjs.TextMatrix(Row, ExcelExportManager_Form.grdExportObjsColEnum.grdExportObjsColExcelSheet)).AddCellandItem(CellA1, EEMItemIndex)
+                                ' SheetCells is the cell map of the sheet named in this row.
+                                SheetCells.AddCellandItem(CellA1, EEMItemIndex)
                             Next
                         Next
 

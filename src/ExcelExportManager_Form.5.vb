@@ -125,8 +125,6 @@ Partial Friend Class ExcelExportManager_Form
 
         Dim GraphsFromObjectType As GraphData_Form.formusageEnum
         Dim SrcGraph As Graph_Cls
-        Dim MatchFound As Boolean
-        Dim ListVal As String
         Dim ItemToClone As ExcelExportItem
 
         ListOfGraphItems.Clear()
@@ -149,25 +147,12 @@ Partial Friend Class ExcelExportManager_Form
         'Go through the list of selected Excel Export Item objects and add them to the items
         'initially read from the application.  New Export items will be kept with the Excel Export file
         ' and will be temporary until saved to the application.
-        MatchFound = False
         For Each ItemToClone In GlobalDeclarations.ExcelExportMgr.GetExcelExportItemList
             If ItemToClone.ExportType = ExcelExportItem.ExportTypeEnum.ExportGraph Then
 
                 If ItemToClone.SourceObjectType = SourceObjectType Then
-                    ' Reset for each export item so an earlier match does not carry over.
-                    MatchFound = False
-                    'Is the item in the list of parameters from junctions?
-                    For Each ListVal In ListOfGraphItems
-                        ' The comparison is against the bare export name. Entries already
-                        ' suffixed with "*" by this loop do not equal it.
-                        If ListVal = ItemToClone.GraphListName Then
-                            MatchFound = True
-                            Exit For
-                        End If
-                    Next ListVal
-
-                    'No match found in the loop of the existing list, so add it based on user file data.
-                    If Not MatchFound And Not ListOfGraphItems.Contains(ItemToClone.GraphListName & "*") Then
+                    'Neither the bare export name nor its "*" entry is in the existing list, so add it based on user file data.
+                    If Not ListOfGraphItems.Contains(ItemToClone.GraphListName) AndAlso Not ListOfGraphItems.Contains(ItemToClone.GraphListName & "*") Then
                         ' The "*" marks a graph known only from the export item list, not from
                         ' the project's graph sets.
                         ListOfGraphItems.Add(ItemToClone.GraphListName & "*")

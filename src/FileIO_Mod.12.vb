@@ -150,7 +150,6 @@ Err_Line:
         'this subroutine reads the preference information from the .ini file and updates the global variables
 
         Dim LocalString As String
-        Dim LocalActionCode As Integer
         Dim LocalFileRef As Integer
         Dim LocalNumHeadingLines As Long
         Dim ErrLocation As String
@@ -204,12 +203,10 @@ NewOpen:
 
         ' Resetting first gives every setting not present in the section its default value.
         Call ResetVRSettings(LocalOutputUDT)
-        LocalActionCode = 0
         ErrLocation = ""
         BuildVRControlData(-1, LocalOutputUDT, "", ErrLocation)
 
-        If Not String.IsNullOrEmpty(ErrLocation) Then
-        Else
+        If String.IsNullOrEmpty(ErrLocation) Then
             FileClose(LocalFileRef)
             ' exits successfully
 

@@ -117,11 +117,11 @@ Partial Module FileIO_Mod
             ' A reader that is still Nothing means the INI file could not be opened, so an empty
             ' INI file is created, if none exists, for the next write to find. Otherwise the open
             ' reader is closed so the file is not left locked.
-            If INIFile Is Nothing AndAlso Not FileExists(INI_FileName) Then
+            If INIFile IsNot Nothing Then
+                INIFile.Close()
+            ElseIf Not FileExists(INI_FileName) Then
                 NewINIFile = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                 NewINIFile.Close()
-            ElseIf INIFile IsNot Nothing Then
-                INIFile.Close()
             End If
             ' Err.Number and Err.Description are filled from the caught exception.
             ErMsg = "Error updating initialization file recent file list. User updates not made. Error #" & ToSTR(Err.Number) & ": " & Err.Description
@@ -785,11 +785,11 @@ Partial Module FileIO_Mod
         Catch ex As Exception
             Dim NewINIFile As StreamWriter
             ' An empty INI file is created only when the reader never opened and no INI file exists.
-            If INIFile Is Nothing AndAlso Not FileExists(INI_FileName) Then
+            If INIFile IsNot Nothing Then
+                INIFile.Close()
+            ElseIf Not FileExists(INI_FileName) Then
                 NewINIFile = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                 NewINIFile.Close()
-            ElseIf INIFile IsNot Nothing Then
-                INIFile.Close()
             End If
             ErMsg = "Error updating initialization file general preferences. User updates not made. Error #" & ToSTR(Err.Number) & ": " & Err.Description
             ShowMessage(ErMsg)

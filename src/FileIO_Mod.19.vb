@@ -218,7 +218,8 @@ Read_Err:
             NewStream.WriteLine(InString)
         Loop
 
-        ' When the source is used up, a blank line and the heading are added before the keys.
+        ' When the source is used up without the heading, a blank line and the heading are added
+        ' before the keys.
         If SourceStream.EndOfStream AndAlso InString <> "[Module Startup]" Then
             NewStream.WriteLine()
             NewStream.WriteLine("[Module Startup]")

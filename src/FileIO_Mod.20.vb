@@ -309,11 +309,11 @@ Partial Module FileIO_Mod
             Dim INIStreamWriter As StreamWriter
             ' A null reader means the INI file was never opened. In that case, if no INI file exists,
             ' an empty one is created; otherwise the reader is closed.
-            If StreamReader Is Nothing AndAlso Not FileExists(INI_FileName) Then
+            If StreamReader IsNot Nothing Then
+                StreamReader.Close()
+            ElseIf Not FileExists(INI_FileName) Then
                 INIStreamWriter = New StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                 INIStreamWriter.Close()
-            ElseIf StreamReader IsNot Nothing Then
-                StreamReader.Close()
             End If
             TextString = "Error updating initialization page configration. User updates not made. Error #" & ToSTR(Err.Number) & ": " & Err.Description
             ShowMessage(TextString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -422,10 +422,6 @@ Partial Module FileIO_Mod
             ' passed in raw: "&lt;" would come out as "&amp;lt;".
             Return Contents.ToString
         End Function
-        Function SanitizeInput()
-            ' StringBuilder.Replace works in place and returns the same builder.
-            Contents = Contents.Replace("&", "&amp;")
-        End Function
     End Class
 
     Friend Class APIGetInfo

@@ -464,8 +464,8 @@ Partial Module FileIO_Mod
             INIFileWrite.WriteLine(lineIn)
         Loop
 
-        ' When the copy loop ran to the end of the file, the section header is written here so
-        ' that the preferences always follow one.
+        ' When the copy loop ran to the end of the file without finding the header, the section
+        ' header is written here so that the preferences always follow one.
         If INIFileRead.EndOfStream AndAlso lineIn <> ComponentData.DatabaseObj(1).GetDBSectionHeader(6, False) Then
             INIFileWrite.WriteLine()
             INIFileWrite.WriteLine(ComponentData.DatabaseObj(1).GetDBSectionHeader(6, False))

@@ -577,11 +577,11 @@ SetEnglish:
             ' If the settings file could not be opened for reading because it does not exist, an
             ' empty file of that name is created. If the reader was opened, it is closed so the
             ' file is not left open.
-            If sr Is Nothing AndAlso Not CommonFiles.FileExists(INI_FileName) Then
+            If sr IsNot Nothing Then
+                sr.Close()
+            ElseIf Not CommonFiles.FileExists(INI_FileName) Then
                 INIFileNo = New IO.StreamWriter(INI_FileName, False, System.Text.Encoding.Default)
                 INIFileNo.Close()
-            ElseIf sr IsNot Nothing Then
-                sr.Close()
             End If
             Dim ErrMsg As String = "Error updating initialization file general preferences. User updates not made. Error #" &
                     CommonStrings.ToSTR(Err.Number) & ": " & Err.Description

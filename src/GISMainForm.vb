@@ -118,9 +118,10 @@ Partial Friend Class GISMainForm
                                 PrivPipesAlreadyLoaded = True
                                 PrivKeyOfPipesFile = FileCounter
                             End If
+                            ' A newly added file starts at scale 1/1.
+                            SelectedFile.ScalePipeLengths(1.0R, 1.0R)
                             ' The key is the running FileCounter. The keys are renumbered below so
                             ' that each key equals its grid row.
-                            SelectedFile.ScalePipeLengths(1.0R, 1.0R)
                             EGISWrapperDictionary.Add(FileCounter, SelectedFile)
                         End If
                     End If
@@ -518,16 +519,7 @@ Partial Friend Class GISMainForm
                             Case ComponentData.objtypesEnum.objtypePipe
                                 Row = "Pipes"
                             Case ComponentData.objtypesEnum.objtypeJct
-                                Select Case EGISWrapperDictionary(FileCounter).JunctionObjectType
-                                    Case JunctionTypeEnum.BRANCH
-                                        Row = "Branches"
-                                    Case JunctionTypeEnum.PUMP
-                                        Row = "Compressors/Fans"
-                                    Case JunctionTypeEnum.TANK
-                                        Row = "Tanks"
-                                    Case JunctionTypeEnum.VALVE
-                                        Row = "Valves"
-                                End Select
+                                Row = JunctionTypeText(EGISWrapperDictionary(FileCounter))
                         End Select
                         ' This rebuilt row shows the file's current type and scaling rather than
                         ' the defaults, so choices made before the removal are kept.
@@ -703,27 +695,19 @@ Partial Friend Class GISMainForm
     ''' </summary>
     Private PrivKeyOfPipesFile As Integer = 0
 
-    ' This sub searches all the GIS Wrappers for the one of the edited row and does the Boolean toggle updating there too and updates the drawing components and screen components
+    ' This sub finds the GIS Wrapper of the edited row and does the Boolean toggle updating there too and updates the drawing components and screen components
     Private Sub GISFileGrid_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GISFileGrid.AfterEdit
-        Dim GISFileName As String
         Select Case e.Col
             Case 0
                 ' Only column 0, the check box, is handled. The row's file is found by its key,
                 ' which equals the row number.
-                GISFileName = GISFileGrid.TextMatrix(e.Row, 1)
-                For Each KVPair As KeyValuePair(Of Integer, EGISWrapper) In EGISWrapperDictionary
-                    Dim TempKey As Integer = KVPair.Key
-                    Dim TempEGISWrapper As EGISWrapper = KVPair.Value
-                    ' Keys equal grid rows, so the wrapper whose key is the edited row is used.
-                    If TempKey = e.Row Then
-                        ' The drawing lists are updated by key first, and then the preview is
-                        ' rebuilt from the whole dictionary.
-                        GISImport.AddOrRemoveFileFromDrawing(TempKey) ' Add or remove the values to the comp and screen lists the other places and need to be added and removed  
-                        GISImport.TempObjectsClear()            ' Remove everything from the grid because we will replace it with find one matching file
-                        GISImport.GISPlacePreviewComponents(EGISWrapperDictionary)
-                        Exit For
-                    End If
-                Next
+                If EGISWrapperDictionary.ContainsKey(e.Row) Then
+                    ' The drawing lists are updated by key first, and then the preview is
+                    ' rebuilt from the whole dictionary.
+                    GISImport.AddOrRemoveFileFromDrawing(e.Row) ' Add or remove the values to the comp and screen lists the other places and need to be added and removed  
+                    GISImport.TempObjectsClear()            ' Remove everything from the grid because we will replace it with find one matching file
+                    GISImport.GISPlacePreviewComponents(EGISWrapperDictionary)
+                End If
         End Select
     End Sub
 

@@ -508,16 +508,16 @@ Partial Class GSCMgr_Form
                     CMB_VariableEditor.DropDownWidth = 1
                     For Each Itm As String In CMB_VariableEditor.Items
                         GWidth = g.MeasureString(Itm, CMB_VariableEditor.Font).Width
-                        If CMB_VariableEditor.DropDownWidth < GWidth + If(CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems, System.Windows.Forms.SystemInformation.VerticalScrollBarWidth + 5, 0) Then
+                        If CMB_VariableEditor.DropDownWidth < GWidth Then
                             CMB_VariableEditor.DropDownWidth = GWidth
-                            If CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems Then
-                                ' A list longer than MaxDropDownItems shows a vertical scroll bar,
-                                ' so its width plus 5 is added. For example, a 120-pixel widest
-                                ' item with a 17-pixel bar gives 142.
-                                CMB_VariableEditor.DropDownWidth = CMB_VariableEditor.DropDownWidth + System.Windows.Forms.SystemInformation.VerticalScrollBarWidth + 5
-                            End If
                         End If
                     Next
+                    If CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems Then
+                        ' A list longer than MaxDropDownItems shows a vertical scroll bar,
+                        ' so its width plus 5 is added. For example, a 120-pixel widest
+                        ' item with a 17-pixel bar gives 142.
+                        CMB_VariableEditor.DropDownWidth += System.Windows.Forms.SystemInformation.VerticalScrollBarWidth + 5
+                    End If
                     g.Dispose()
 
                 End If

@@ -1235,13 +1235,9 @@ Friend Class GeneralComponent
                     ClipSB.Append(vbTab & vbTab & vbTab & vbTab & vbTab)
                 ElseIf CurveFitType = 1 Or CurveFitType = -2 Then
                     ' Always five cells, for constants a to e; entries beyond NumCurveFitConsts
-                    ' are written as 0.
+                    ' are written as 0, which CurveFitConstant returns for them.
                     For IDX = 0 To 4
-                        If IDX < NumCurveFitConsts Then
-                            ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(IDX)))
-                        Else
-                            ClipSB.Append(vbTab & ToSTR(0))
-                        End If
+                        ClipSB.Append(vbTab & ToSTR(CurveFitConstant(IDX)))
                     Next
                 ElseIf CurveFitType = 2 Then
                     For IDX = 0 To 4
@@ -1383,14 +1379,9 @@ Friend Class GeneralComponent
                     Dim JctRawDataSet As RawDataSet = Nothing
                     For IDX As Integer = 0 To 4
                         ' The index runs to 4 for five constants; entries beyond NumCurveFitConsts
-                        ' show as 0.
-                        If IDX < NumCurveFitConsts Then
-                            If IDX <> 0 Then LozzStr &= ", "
-                            LozzStr &= ToSTR(mvarCurveFitConstant(IDX))
-                        Else
-                            If IDX <> 0 Then LozzStr &= ", "
-                            LozzStr &= "0"
-                        End If
+                        ' show as 0, which CurveFitConstant returns for them.
+                        If IDX <> 0 Then LozzStr &= ", "
+                        LozzStr &= ToSTR(CurveFitConstant(IDX))
                     Next
                     ' The header names and curve type are set on the data set returned by
                     ' RawDataManager, and that same set is returned.

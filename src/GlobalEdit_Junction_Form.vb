@@ -1450,13 +1450,6 @@ Friend Class GlobalEdit_Junction_Form
         Call FlashCurrentStep()
     End Sub
 
-    Private Sub SetHeadingFont(Heading As Control, Body As Control, Style As FontStyle)
-        Dim OldFont As Drawing.Font = Heading.Font
-        Heading.Font = New Drawing.Font(Body.Font.Name, Body.Font.Size, Style)
-        ' A font inherited from the parent or shared with the body label is still in use elsewhere.
-        If OldFont IsNot Body.Font AndAlso (Heading.Parent Is Nothing OrElse OldFont IsNot Heading.Parent.Font) Then OldFont.Dispose()
-    End Sub
-
     ''' <summary>
     ''' Image index order is 0 = 1, 1 = 2, 2 = 3a, 3 = 3b, 4 = 4, 5 = 5, matching the lookups in
     ''' Directions_SetupForNextStep. Each call appends, so the first six entries are the ones used.

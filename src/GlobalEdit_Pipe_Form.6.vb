@@ -66,13 +66,6 @@ Partial Class GlobalEdit_Pipe_Form
         FlashCurrentStep()
     End Sub
 
-    Private Sub SetHeadingFont(Heading As Control, Body As Control, Style As FontStyle)
-        Dim OldFont As Font = Heading.Font
-        Heading.Font = New Font(Body.Font.Name, Body.Font.Size, Style)
-        ' A font inherited from the parent or shared with the body label is still in use elsewhere.
-        If OldFont IsNot Body.Font AndAlso (Heading.Parent Is Nothing OrElse OldFont IsNot Heading.Parent.Font) Then OldFont.Dispose()
-    End Sub
-
     Private Sub MakeNumberImageLists()
         EnabledNumberImages.Add(My.Resources.Resources.aft16_Number_1)
         EnabledNumberImages.Add(My.Resources.Resources.aft16_Number_2)

@@ -187,11 +187,7 @@ Public Class GraphAnnotationProperties_UC
     ''' from the annotation before the dialog and cleared on every path after that.
     ''' </summary>
     Private Sub RepositoryItemButtonEdit2_ButtonPressed(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles RepositoryItemButtonEdit2.ButtonPressed
-        Dim ScenariosDialog As New SelectScenario_Form
-        If CurrentAnnotations.Count > 1 Then
-            ScenariosDialog.Dispose()
-            Return
-        End If
+        If CurrentAnnotations.Count > 1 Then Return
         ScenarioMgr.ClearSelectedScenarios()
         ' An annotation shown in all scenarios preselects every scenario from 1 to NumScenarios;
         ' otherwise its scenarios are matched by path name.
@@ -207,9 +203,10 @@ Public Class GraphAnnotationProperties_UC
                 Next
             End If
         End If
-        ScenariosDialog.ShowDialog(Me)
-        Dim ScenariosResult = ScenariosDialog.DialogResult
-        ScenariosDialog.Dispose()
+        Dim ScenariosResult As DialogResult
+        Using ScenariosDialog As New SelectScenario_Form
+            ScenariosResult = ScenariosDialog.ShowDialog(Me)
+        End Using
         ' On cancel the annotation keeps its previous scenarios.
         If ScenariosResult = DialogResult.Cancel Then
             ScenarioMgr.ClearSelectedScenarios()

@@ -276,7 +276,7 @@ Partial Friend Class GraphData_Form
             ResizeMe()
         Catch ex As Exception
             LoadFlag = False
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
             Exit Sub
         Finally
             If Me.TopLevel Then

@@ -489,19 +489,9 @@ Partial Friend Class GraphData_Form
 
         For i = 1 To ComponentData.NumberOfComponentTypes(17)
 
-            ' Under transient XTS analysis every pump is counted without the JctClosedBy test.
-            If FORMMDI.AnalysisType <> analysisTypeEnum.analysisTypeTransientXTS Then             ' pumps are always active in transient XTS
-
-                With JctPump(i)
-                    If String.IsNullOrEmpty(.JctClosedBy) Then       'make sure the inactive pumps are not in the list
-
-                        NumPumpsWithFlow += 1
-                        TempTag(NumPumpsWithFlow) = .Number
-
-                    End If
-                End With
-
-            Else
+            ' Under transient XTS analysis every pump is counted without the JctClosedBy test (pumps
+            ' are always active there); otherwise only pumps with an empty JctClosedBy are counted.
+            If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS OrElse String.IsNullOrEmpty(JctPump(i).JctClosedBy) Then
                 NumPumpsWithFlow += 1
                 TempTag(NumPumpsWithFlow) = JctPump(i).Number
             End If

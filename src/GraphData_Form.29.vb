@@ -350,7 +350,6 @@ Partial Class GraphData_Form
 
                 Dim PnlHeight As Integer
                 If PNL_Center Is Nothing Then
-                    PnlWidth = Me.Width + 6
                     PnlHeight = Me.Height - 42 + 2
                     Me.pnlBottom.Height = 42
                     If Me.Enabled Then
@@ -701,8 +700,8 @@ Partial Class GraphData_Form
         lasttip = ""
     End Sub
 
-    Private Sub chklst_Forces_MouseMove(sender As Object, e As MouseEventArgs) Handles chklst_Forces.MouseMove, chklist_PFAForces.MouseMove
-        If sender Is chklst_Forces Then chklst_Forces_ShowTooltip(e)
+    Private Sub chklst_Forces_MouseMove(sender As Object, e As MouseEventArgs) Handles chklst_Forces.MouseMove
+        chklst_Forces_ShowTooltip(e)
 
     End Sub
     Private Sub chklst_Forces_ShowTooltip(e As MouseEventArgs)

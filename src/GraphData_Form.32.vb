@@ -296,7 +296,7 @@ Partial Friend Class GraphData_Form
                                 End If
                             End If
                         Else
-                            If Not (tmpGTO.PipeTagCommon = CInt(.TextMatrix(item.Item1, 3))) Then
+                            If tmpGTO.PipeTagCommon <> CInt(.TextMatrix(item.Item1, 3)) Then
                                 If tmpGTO.PipeTagFirst = tmpGTO.PipeTagCommon Then
                                     tmpGTO.PipeTagCommon = tmpGTO.PipeTagLast
                                 Else

@@ -305,9 +305,7 @@ Friend Class GraphFormatSeries_Form
     If annotation Is Nothing Then Return
 
     If Not loading Then
-      ' Controls run in reverse row order, so the row position counts down from Count - 1 to 0;
-      ' each style is looked up by the position of the row's own series in the chart.
-      Dim positionInStyles As Integer = pnlLines.Controls.Count - 1
+      ' Each row's style is looked up by the position of the row's own series in the chart.
       For Each G As GraphFormat_UC In pnlLines.Controls
 
         Dim style As GraphAnnotation.SeriesStyle = annotation.PreviouslyUsedStyleBySeriesIndex(chart.Series.IndexOf(G.Series))
@@ -316,8 +314,6 @@ Friend Class GraphFormatSeries_Form
         style.DashStyle = CType(G.cmbLineStyle.RENVEVIAListSelectedValue(), DashStyle)
         style.Title = G.txtLegendText.Text
         style = Nothing
-
-        positionInStyles -= 1
       Next
     End If
   End Sub

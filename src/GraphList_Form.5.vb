@@ -422,9 +422,6 @@ Partial Class GraphList_Form
         ComponentData.GuideSettings.AutoShowGraphGuide = prevAutoShowGuide   'this tells it so it will automatically start showing guides again for the graphs
 
     End Sub
-    <System.Runtime.InteropServices.DllImport("user32.dll")> Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
-    End Function
-
     Private Sub GraphListUC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetFonts(Me)
 
@@ -434,15 +431,7 @@ Partial Class GraphList_Form
         'graph list icon
         Dim bmp_Graph As New Bitmap(FORMMenus.tb_GR_FormatDetail.Image)
         ' The icon is made from an HICON taken from the toolbar image copy.
-        Dim hIcon As IntPtr = bmp_Graph.GetHicon
-        Using tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
-            Me.Icon = CType(tmpIcon.Clone(), System.Drawing.Icon)
-        End Using
-        Try
-            DestroyIcon(hIcon)
-        Catch
-            ' No user32 under Mono: the handle stays, as it did before.
-        End Try
+        Me.Icon = IconFromBitmap(bmp_Graph)
         bmp_Graph.Dispose()
 
         'reload the graph list

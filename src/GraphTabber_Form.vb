@@ -524,10 +524,6 @@ Friend Class GraphTabber_Form
                 ' Compares main graph names only, docked tabs before floating ones. An exception
                 ' returns False.
                 If CType(doc.Control, GraphTiler_UC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then Return True
-                If CType(doc.Control, GraphTiler_UC).GraphGroup Is Nothing Then
-                Else
-
-                End If
             Next
         Catch ex As Exception
             Return False
@@ -535,10 +531,6 @@ Friend Class GraphTabber_Form
         Try
             For Each doc As DevExpress.XtraBars.Docking2010.Views.Tabbed.Document In TabbedView1.FloatDocuments
                 If CType(doc.Control, GraphTiler_UC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then Return True
-                If CType(doc.Control, GraphTiler_UC).GraphGroup Is Nothing Then
-                Else
-
-                End If
             Next
         Catch ex As Exception
             Return False

@@ -116,7 +116,8 @@ Partial Class Graph_UC
                 GraphAxisY.VisualRange.MaxValue = SeriesPoint.Values(0) + YVisualRange / 2
             End If
             ' Picks one of four connector angles from the point's argument against the horizontal
-            ' centre of the visible X range, and its value against the vertical centre of the visible Y range.
+            ' centre of the visible X range, and its value against the vertical centre of the
+            ' visible Y range.
             If SeriesPoint.NumericalArgument < GraphAxisX.VisualRange.MaxValue - XVisualRange / 2 Then
                 'Angolo interno a sx
                 If (SeriesPoint.Values(0) < GraphAxisY.VisualRange.MaxValue - YVisualRange / 2) Then

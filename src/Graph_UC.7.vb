@@ -342,7 +342,6 @@ Partial Friend Class Graph_UC
             If GraphGraphset.GraphType = GraphData_Form.formusageEnum.formusagePFA Then
                 If ComponentData.ScenarioMgr.ActiveScenario.ScenarioTypeFlag = i_ScenarioType.ACAScenario Then
                 Else
-                    Using labelFont As New Font(Me.Font.FontFamily.Name, 8)
                     For Each sp7 As SeriesAndPointIndex In PFARecords
 
                         Dim dxDiag As DevExpress.XtraCharts.SwiftPlotDiagram = CType(GRA_Data.Diagram, DevExpress.XtraCharts.SwiftPlotDiagram)
@@ -389,7 +388,6 @@ Partial Friend Class Graph_UC
                             End If
                         End If
                     Next
-                    End Using
                 End If
             End If
         Catch
@@ -402,7 +400,6 @@ Partial Friend Class Graph_UC
 
             If GraphGraphset.GraphType = GraphData_Form.formusageEnum.formusagePumpSystemCurve Or
                     GraphGraphset.GraphType = GraphData_Form.formusageEnum.formusageNotvisible Then
-                Using labelFont As New Font(Me.Font.FontFamily.Name, 8)
                 For Each sp7 As SeriesAndPointIndex In PFARecords
 
                     Dim dxDiag As DevExpress.XtraCharts.SwiftPlotDiagram = CType(GRA_Data.Diagram, DevExpress.XtraCharts.SwiftPlotDiagram)
@@ -428,7 +425,7 @@ Partial Friend Class Graph_UC
                             newjrect.text = ""
                             newjrect.point = sp7
                             JCTrects.Add(newjrect)
-                            Using sbrush As New SolidBrush(GRA_Data.Series(sp7.Series).View.Color), spen As New Pen(GRA_Data.Series(sp7.Series).View.Color, CSng(2))
+                            Using spen As New Pen(GRA_Data.Series(sp7.Series).View.Color, CSng(2))
                             e.Graphics.DrawLine(spen, rect.X, rect.Bottom, rect.Right, rect.Top)
                             e.Graphics.DrawLine(spen, rect.X, rect.Y, rect.Right, rect.Bottom)
                             End Using
@@ -456,14 +453,13 @@ Partial Friend Class Graph_UC
                             newjrect.text = ""
                             newjrect.point = sp7
                             JCTrects.Add(newjrect)
-                            Using sbrush As New SolidBrush(GRA_Data.Series(sp7.Series).View.Color), spen As New Pen(GRA_Data.Series(sp7.Series).View.Color, CSng(2))
+                            Using spen As New Pen(GRA_Data.Series(sp7.Series).View.Color, CSng(2))
                             e.Graphics.DrawLine(spen, rect.X, rect.Bottom, rect.Right, rect.Top)
                             e.Graphics.DrawLine(spen, rect.X, rect.Y, rect.Right, rect.Bottom)
                             End Using
                         End If
                     End If
                 Next
-                End Using
             End If
         Catch ex As Exception
 

@@ -155,8 +155,6 @@ Partial Friend Class Graph_UC
         sld_AnimateSpeed.ColorElapsedInner = System.Drawing.SystemColors.ControlDark
         sld_AnimateSpeed.ColorElapsedOuter = System.Drawing.SystemColors.ControlDark
         AddHandler GraphGraphset.PropertiesChanged, AddressOf GraphPropertiesChanged
-        Dim GraphIcon As New System.Drawing.Bitmap(FORMMenus.tb_Window_GraphResults.Image)
-        GraphIcon.Dispose()
         clear(False)
         If TypeOf Parent Is GraphTilerGroup_UC Then
             ShowToolbar(True)

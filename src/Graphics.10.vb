@@ -568,10 +568,10 @@ Partial Module Graphics
                     PipeSizingUnits(ModeInt, ParamIndex) = OtherVisualOpt.PipeSizingUnits(ModeInt, ParamIndex)
                 Next ParamIndex
 
-                ' The design requirement loops take their bound from the current constraint sets,
-                ' the same value ResizeDRArrays used to size these arrays. The source must have
+                ' The design requirement loops run to the bound ResizeDRArrays (through Initialize
+                ' above) gave these arrays from the current constraint sets. The source must have
                 ' been sized against the same sets.
-                For DRIndex = 0 To If(PipeConstraints Is Nothing, 0, PipeConstraints.NumConstraintSets)
+                For DRIndex = 0 To PipeDesignRequirements.GetUpperBound(1)
                     PipeDesignRequirements(ModeInt, DRIndex) = OtherVisualOpt.PipeDesignRequirements(ModeInt, DRIndex)
                 Next DRIndex
 
@@ -585,7 +585,7 @@ Partial Module Graphics
                     JctUnits(ModeInt, ParamIndex) = OtherVisualOpt.JctUnits(ModeInt, ParamIndex)
                 Next ParamIndex
 
-                For DRIndex = 0 To If(JctConstraints Is Nothing, 0, JctConstraints.NumConstraintSets)
+                For DRIndex = 0 To JctDesignRequirements.GetUpperBound(1)
                     JctDesignRequirements(ModeInt, DRIndex) = OtherVisualOpt.JctDesignRequirements(ModeInt, DRIndex)
                 Next DRIndex
 
@@ -594,7 +594,7 @@ Partial Module Graphics
                     PumpUnits(ModeInt, ParamIndex) = OtherVisualOpt.PumpUnits(ModeInt, ParamIndex)
                 Next ParamIndex
 
-                For DRIndex = 0 To If(PumpConstraints Is Nothing, 0, PumpConstraints.NumConstraintSets)
+                For DRIndex = 0 To PumpDesignRequirements.GetUpperBound(1)
                     PumpDesignRequirements(ModeInt, DRIndex) = OtherVisualOpt.PumpDesignRequirements(ModeInt, DRIndex)
                 Next DRIndex
 
@@ -603,7 +603,7 @@ Partial Module Graphics
                     ValveUnits(ModeInt, ParamIndex) = OtherVisualOpt.ValveUnits(ModeInt, ParamIndex)
                 Next ParamIndex
 
-                For DRIndex = 0 To If(CVConstraints Is Nothing, 0, CVConstraints.NumConstraintSets)
+                For DRIndex = 0 To ValveDesignRequirements.GetUpperBound(1)
                     ValveDesignRequirements(ModeInt, DRIndex) = OtherVisualOpt.ValveDesignRequirements(ModeInt, DRIndex)
                 Next DRIndex
 

@@ -137,8 +137,8 @@ Partial Friend Class ReliefValve
                         ' A CurveFitType other than 1, -2 or 2 appends nothing, so this row has no
                         ' constant cells.
                         If CurveFitType = 1 Or CurveFitType = -2 Then
-                            ' Always five cells. Constants at index 0 through NumCurveFitConsts
-                            ' - 1 are written and the rest are padded with 0. For example,
+                            ' Always five cells. Constants at index 0 through NumCurveFitConsts - 1
+                            ' are written and the rest are padded with 0. For example,
                             ' NumCurveFitConsts = 2 gives c0, c1, 0, 0, 0.
                             For i As Integer = 0 To 4
                                 If i < NumCurveFitConsts Then

@@ -130,29 +130,21 @@ Partial Friend Class TransferEPA_Form
                                 Next
                                 Dim jtext As String
                                 Dim jbranch As Integer
+                                ' A last field that starts with ";" and is longer than two
+                                ' characters becomes the junction text without its first
+                                ' character. For example, ";Main" gives "Main". Otherwise the
+                                ' text is "Branch " plus the ID.
+                                If s(s.Length - 1).Length > 2 AndAlso s(s.Length - 1).StartsWith(";") Then
+                                    jtext = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 1)
+                                Else
+                                    jtext = "Branch " & s(0)
+                                End If
                                 If EPANetFile.HasAlphaCharacters(s(0)) Then
-                                    ' A last field that starts with ";" and is longer than two
-                                    ' characters becomes the junction text without its first
-                                    ' character. For example,
-                                    ' ";Main" gives "Main". Otherwise the text is "Branch "
-                                    ' plus the ID.
-                                    If s(s.Length - 1).Length > 2 AndAlso s(s.Length - 1).StartsWith(";") Then
-                                        jtext = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 1)
-                                    Else
-                                        jtext = "Branch " & s(0)
-                                    End If
-
                                     ' Text junction IDs are always in JCTDictionary from the
                                     ' first pass.
                                     jbranch = JCTDictionary(s(0))
                                     epa_file.AddJct(CStr(jtext), jbranch, CDbl(s(1)), CDbl(s(2)), 0, s(0))
                                 Else
-                                    If s(s.Length - 1).Length > 2 AndAlso s(s.Length - 1).StartsWith(";") Then
-                                        jtext = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 1)
-                                    Else
-                                        jtext = "Branch " & s(0)
-                                    End If
-
                                     epa_file.AddJct(CStr(jtext), CInt(s(0)), CDbl(s(1)), CDbl(s(2)), 0, s(0))
                                 End If
                             End If

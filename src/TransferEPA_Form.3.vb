@@ -292,18 +292,23 @@ Partial Friend Class TransferEPA_Form
                         AddUpstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
                         pipeID = Math.Round(PipeObj(Junction.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(Junction.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
-                        If PipeObj(Junction.GetUpstreamPipeIndex(False)).RoughnessType = 0 Then pipeRoughness = Math.Round(PipeObj(Junction.GetUpstreamPipeIndex(False)).Roughness * Convert_To_Feet(PipeObj(Junction.GetUpstreamPipeIndex(False)).RoughnessUnits), 4) Else pipeRoughness = PipeObj(Junction.GetUpstreamPipeIndex(False)).Roughness
+                        ' As for plain pipes above, only absolute roughness carries length units.
+                        Dim UpP As Pipe_Cls = PipeObj(Junction.GetUpstreamPipeIndex(False))
+                        If UpP.RoughnessType = 0 Then
+                            pipeRoughness = Math.Round(UpP.Roughness * Convert_To_Feet(UpP.RoughnessUnits), 4)
+                        Else
+                            pipeRoughness = UpP.Roughness
+                        End If
                         pipeLoss = Junction.JCheckValve.LossValueUser
 
                         If JctObj(PipeObj(Junction.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
                             ' The check valve is written as a pipe with CV status and length 1,
                             ' taking its diameter and roughness from the upstream pipe.
                             EPA_Info.AddPipe(nextOptionPipeNumber, JctObj(PipeObj(Junction.GetUpstreamPipeIndex(False)).UpstreamJctIndex).Number, JctObj(PipeObj(Junction.GetDownstreamPipeIndex).DownstreamJctIndex).Number, 1, pipeID, pipeRoughness, pipeLoss, EPA_PipeStatus.CV, False, False, "", "", "", "")
-                            nextOptionPipeNumber += 1
                         Else
                             EPA_Info.AddPipe(nextOptionPipeNumber, nextOpenJctNumber - 1, nextOpenJctNumber, 1, pipeID, pipeRoughness, pipeLoss, EPA_PipeStatus.CV, False, False, "", "", "", "")
-                            nextOptionPipeNumber += 1
                         End If
+                        nextOptionPipeNumber += 1
 
                         AddDownstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 

@@ -123,11 +123,11 @@ Partial Friend Class TransferEPA_Form
                 lastvertexnumber = GetLastVertexForPump_or_ValveFromID(import, VertID)
 
 
-                ' -1 means no vertex carries this ID, so the pump goes at the midpoint of its end
-                ' nodes. For example, (0,0) and (10,20) give (5,10).
                 If end_coord Is Nothing OrElse (lastvertexnumber = -1 AndAlso start_coord Is Nothing) Then
                     Continue For
                 End If
+                ' -1 means no vertex carries this ID, so the pump goes at the midpoint of its end
+                ' nodes. For example, (0,0) and (10,20) give (5,10).
                 If lastvertexnumber = -1 Then
                     'we have a pump with no vertex between start and end
                     newpoint = New PointF((end_coord.X + start_coord.X) / 2, (end_coord.Y + start_coord.Y) / 2)
@@ -450,10 +450,11 @@ Partial Friend Class TransferEPA_Form
 
 
     ''' <summary>
-    ''' Valves, then pumps, numbered below the first free junction number get consecutive new
-    ''' numbers from it. For example, if the highest junction is 40, a reservoir is 45 and a tank is
-    ''' 12, then avj is 46; valve 3 becomes 46 and pump 5 becomes 47, while valve 50 is kept. Each
-    ''' change is recorded in corrections as old number (as a string key) to new number.
+    ''' Valves, then pumps, numbered below the first free junction number get new numbers counting
+    ''' up from it, skipping numbers another valve or pump already holds. For example, if the
+    ''' highest junction is 40, a reservoir is 45 and a tank is 12, then avj is 46; valve 3 becomes
+    ''' 46 and pump 5 becomes 47, while valve 50 is kept. Each change is recorded in corrections as
+    ''' old number (as a string key) to new number.
     ''' </summary>
     Friend Sub FixSpecialJunctionNumbers(jcts() As EPA_Jct, resvrs() As EPA_Reservoir, tanks() As EPA_Tank, valves() As EPA_Valve, pumps() As EPA_Pump, ByRef corrections As Dictionary(Of String, Integer), ByRef import As EPANetFile.EPA_Info)
 

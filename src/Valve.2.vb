@@ -412,8 +412,8 @@ Partial Friend Class Valve
                             For idx = 0 To 4
                                 ' Constants run from index 0 up to NumCurveFitConsts - 1, and the
                                 ' rest are padded with 0. With NumCurveFitConsts = 2 the row is
-                                ' c0, c1, 0, 0, 0. A
-                                ' CurveFitType other than 1, -2 or 2 appends no cells at all.
+                                ' c0, c1, 0, 0, 0. A CurveFitType other than 1, -2 or 2 appends no
+                                ' cells at all.
                                 If idx < NumCurveFitConsts Then
                                     ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(idx)))
                                 Else

@@ -214,9 +214,12 @@ Partial Class Workspace_Form
 
     Private Sub Splitter_Undefined_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Splitter_Undefined.Paint
         'draw lines on either side of splitter for use on gray tool palette
-        e.Graphics.DrawLine(New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))), New Point(Splitter_Undefined.ClientRectangle.Location), New Point(Splitter_Undefined.ClientRectangle.Left, Splitter_Undefined.ClientRectangle.Bottom))
-        ' The right edge of ClientRectangle is exclusive, so the last visible column is Width - 1.
-        e.Graphics.DrawLine(New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))), New Point(Splitter_Undefined.ClientRectangle.Left + Splitter_Undefined.ClientRectangle.Width - 1, Splitter_Undefined.ClientRectangle.Top), New Point(Splitter_Undefined.ClientRectangle.Left + Splitter_Undefined.ClientRectangle.Width - 1, Splitter_Undefined.ClientRectangle.Bottom))
+        Dim r As Rectangle = Splitter_Undefined.ClientRectangle
+        Using darkPen As New Pen(ControlPaint.Dark(Splitter_Undefined.BackColor))
+            e.Graphics.DrawLine(darkPen, New Point(r.Location), New Point(r.Left, r.Bottom))
+            ' The right edge of ClientRectangle is exclusive, so the last visible column is Width - 1.
+            e.Graphics.DrawLine(darkPen, New Point(r.Left + r.Width - 1, r.Top), New Point(r.Left + r.Width - 1, r.Bottom))
+        End Using
     End Sub
 
     Private Sub ToolboxPipe_MouseLeave(sender As Object, e As System.EventArgs) Handles ToolboxPipe.MouseLeave
