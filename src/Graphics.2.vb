@@ -122,7 +122,9 @@ Partial Module Graphics
                 ReDim YSum(MaxPoints_Renamed)
                 ReDim SumTemp(MaxPoints_Renamed)
                 ReDim XSave(MaxPoints_Renamed)
+                Colheads.Add(Series.LegendText)
                 NumPoints_Renamed = Series.Points.Count
+                i_indices(0) = NumPoints_Renamed
                 For x = 1 To NumPoints_Renamed
                     CatData(1, x) = CDbl(Series.Points.Item(x - 1).NumericalArgument)
                     If Series.Points(x - 1).IsEmpty Then
@@ -152,7 +154,7 @@ Partial Module Graphics
             Dim CommonData(MaxPoints_Renamed), CommonData2(MaxPoints_Renamed) As Double
             With TempGraph
                 For i = 2 To NumSer
-                    For numpts = 1 To NumPoints_Renamed
+                    For numpts = 1 To MaxPoints_Renamed
                         CommonData(numpts) = CatData(i - 1, numpts)
                         CommonData2(numpts) = CatData(i, numpts)
                     Next
