@@ -36,8 +36,8 @@ Partial Module Graphics
 
         For x = 0 To img.Width - 1
             For y = 0 To img.Height - 1
-                ' Pixels whose Name compares equal to "ffffff" keep their original alpha.
-                If img.GetPixel(x, y).Name = "ffffff" Then
+                ' Opaque white pixels keep their original alpha.
+                If img.GetPixel(x, y).ToArgb() = Color.White.ToArgb() Then
                     'dont' set
                 Else
                     img.SetPixel(x, y, Color.FromArgb(alpha, img.GetPixel(x, y)))
