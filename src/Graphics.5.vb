@@ -267,6 +267,7 @@ Partial Friend Module Graphics
 
                 ' The VRText lead-in is set only for non-transient groups, or for any group when
                 ' XTS is enabled.
+                DisplayText = ""
                 If ParamGroup <> ComponentData.OutputParamGroupEnum.paramGroupPipeTransient OrElse GlobalDeclarations.XTSEnabled Then DisplayText = If(String.IsNullOrEmpty(OutputParams(ParamID).VRText), "", OutputParams(ParamID).VRText)
 
                 If OutputParams(Abs(ParamID)).TextOnlyOutput Then
@@ -497,9 +498,8 @@ Partial Friend Module Graphics
             End Select
         End If
 
-        ' Prefix is never Nothing, so when no requirement applies this returns the bare prefix
-        ' with empty text after "┴".
-        Return If(Prefix, "")
+        ' When no requirement applies this returns an empty string, so the caller adds no label.
+        Return ""
     End Function
 
 End Module
