@@ -121,16 +121,17 @@ Partial Module Graphics
                     Dim OutputTextLine(MaxJctIndex) As String
                     SolveMod.GetJctInputVars(OutputTextLine, paramId, 0)
                     For ctr = 1 To numAllSelectedJuncs
-                        VRParamValuesByParam(paramId)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(paramId)(arrIntegerPID(ctr)), OutputTextLine(ctr))
+                        VRParamValuesByParam(paramId)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(paramId)(arrIntegerPID(ctr)), OutputTextLine(arrIntegerPID(ctr)))
                     Next ctr
                 Else
                     For ctr = 1 To numAllSelectedJuncs
-                        Dim OLDVals(numAllSelectedJuncs) As Double
+                        Dim OLDVals(MaxJctIndex) As Double
                         Dim VRUnitsString_inputs As String = GetJctInUnits(paramId)
                         ' Junctions whose input units check returns "None" are skipped and keep
                         ' only their label.
                         If ChkInUnits(arrIntegerPID(ctr), paramId) <> "None" Then
                             SolveMod.GetJctOutputVars(OLDVals, paramId, VRUnitsString_inputs, arrIntegerPID(ctr), True, TimeStep)
+                            OLDVals(ctr) = OLDVals(arrIntegerPID(ctr))
                             If OutputParams(paramId).UsesUnits Then
                                 VRUnitsString_inputs = GetCustomDisplayUnit(OutputParams(paramId).UnitType, VRUnitsString_inputs)
                             End If
