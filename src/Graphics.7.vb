@@ -66,7 +66,7 @@ Partial Module Graphics
                     i += 1
                 Next
 
-                If ComponentData.PipeOutputParams(ParamID).TextOnlyOutput Then
+                If OutputParams(Math.Abs(ParamID)).TextOnlyOutput Then
 
                     'Get pipe input vars
                     Dim InputTextArray(MaxPipeIndex) As String ' This is returned by reference.
@@ -99,20 +99,20 @@ Partial Module Graphics
                             'Checking for special os.write values
                             'CustomDisplayUnit will be converted value based on param type and initial unit
                             'This handles prepend cases, not prepend cases, and NA cases
-                            If OutputParams(ParamID).UsesUnits Then
+                            If OutputParams(Math.Abs(ParamID)).UsesUnits Then
                                 ' This conversion runs after GetPipeOutputVars, so the value is
                                 ' fetched in the unconverted unit.
-                                DefaultPipeUnitText = GetCustomDisplayUnit(OutputParams(ParamID).UnitType, DefaultPipeUnitText)
+                                DefaultPipeUnitText = GetCustomDisplayUnit(OutputParams(Math.Abs(ParamID)).UnitType, DefaultPipeUnitText)
                             End If
 
                             ' Only values above the special-flag threshold are printed as numbers.
                             ' A value at or below it is a flag and falls through to the
                             ' not-applicable text.
-                            If OutputParams(ParamID).UsesUnits And (PipeOutputVals(PipeIndex) > GetSpecialOutputFlags(0, True)) And VisualOutput.ShowUnits Then
+                            If OutputParams(Math.Abs(ParamID)).UsesUnits And (PipeOutputVals(PipeIndex) > GetSpecialOutputFlags(0, True)) And VisualOutput.ShowUnits Then
                                 ValueRep(ParamID)(PipeIndex) &= " " & FormattedNumber(PipeOutputVals(PipeIndex), PipeOutputVals(PipeIndex), PipeOutputVals(PipeIndex), VisualOutput.Digits)
-                            ElseIf OutputParams(ParamID).UsesUnits And (PipeOutputVals(PipeIndex) > GetSpecialOutputFlags(0, True)) Then
+                            ElseIf OutputParams(Math.Abs(ParamID)).UsesUnits And (PipeOutputVals(PipeIndex) > GetSpecialOutputFlags(0, True)) Then
                                 ValueRep(ParamID)(PipeIndex) &= " " & FormattedNumber(PipeOutputVals(PipeIndex), PipeOutputVals(PipeIndex), PipeOutputVals(PipeIndex), VisualOutput.Digits) & " " & DefaultPipeUnitText
-                            ElseIf (Not OutputParams(ParamID).UsesUnits) And (PipeOutputVals(PipeIndex) > GetSpecialOutputFlags(0, True)) Then
+                            ElseIf (Not OutputParams(Math.Abs(ParamID)).UsesUnits) And (PipeOutputVals(PipeIndex) > GetSpecialOutputFlags(0, True)) Then
                                 ValueRep(ParamID)(PipeIndex) &= " " & FormattedNumber(PipeOutputVals(PipeIndex), PipeOutputVals(PipeIndex), PipeOutputVals(PipeIndex), VisualOutput.Digits)
                             Else
                                 'Case os.na, os.write, others...
