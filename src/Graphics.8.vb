@@ -952,6 +952,7 @@ Partial Module Graphics
                 graphcs.DrawImage(FirstImage, New Point(0, 0))
                 graphcs.DrawImage(SecondImage, New Point(FirstImage.Width + 1 + AdditionalBuffer, 0))
         End Select
+        graphcs.Dispose()
         Return TempImage
 
     End Function
