@@ -20,6 +20,7 @@ Partial Module Graphics
         ' 30 becomes 0. DarkenAmount must not be negative, or a byte can pass 255 and fail on
         ' narrowing.
         For count As Integer = 0 To rgbValues.Length - 1
+            If (Image.PixelFormat = Imaging.PixelFormat.Format32bppArgb OrElse Image.PixelFormat = Imaging.PixelFormat.Format32bppPArgb) AndAlso count Mod 4 = 3 Then Continue For
             If rgbValues(count) >= DarkenAmount Then
                 rgbValues(count) -= DarkenAmount
             Else
@@ -455,7 +456,7 @@ Partial Module Graphics
                         Flip = False
                         ' This quadrant straddles 0/360 and can include boundary stubs at 45 or
                         ' 315, hence the 46 and 314 limits. Angles 10 and 30 put 10 first, 320 and
-                        ' 350 put 350 first, and 340 and 20 put 340 first.
+                        ' 350 put 320 first, and 340 and 20 put 340 first.
                         If RENVEVIAAnglesSorted(RightUpStubs(0)) < 46 And RENVEVIAAnglesSorted(RightUpStubs(1)) < 46 Then
                             If RENVEVIAAnglesSorted(RightUpStubs(0)) < RENVEVIAAnglesSorted(RightUpStubs(1)) Then
                                 ExpectedPipeOrder(1) = RightUpStubs(0)
@@ -465,7 +466,7 @@ Partial Module Graphics
                                 ExpectedPipeOrder(2) = RightUpStubs(0)
                             End If
                         ElseIf RENVEVIAAnglesSorted(RightUpStubs(0)) > 314 And RENVEVIAAnglesSorted(RightUpStubs(1)) > 314 Then
-                            If RENVEVIAAnglesSorted(RightUpStubs(0)) > RENVEVIAAnglesSorted(RightUpStubs(1)) Then
+                            If RENVEVIAAnglesSorted(RightUpStubs(0)) < RENVEVIAAnglesSorted(RightUpStubs(1)) Then
                                 ExpectedPipeOrder(1) = RightUpStubs(0)
                                 ExpectedPipeOrder(2) = RightUpStubs(1)
                             Else
