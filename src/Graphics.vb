@@ -251,8 +251,8 @@ Partial Module Graphics
             NumPipeProfileParameters -= 4
         End If
 
-        ' Entries are filled by index, not in the order written below. For entries 0 to 25 the ID
-        ' is set equal to the array index.
+        ' Entries are filled by index, not in the order written below. Each entry's ID is set
+        ' equal to its array index.
         ReDim PipeProfileParameters(NumPipeProfileParameters - 1)
 
         With PipeProfileParameters(0)
@@ -442,24 +442,28 @@ Partial Module Graphics
         End With
         With PipeProfileParameters(26)
             .Description = "Nusselt Number"
+            .ID = 26
             .InletPipeOutputType = 179
             .OutletPipeOutputType = 180
         End With
 
         With PipeProfileParameters(27)
             .Description = "Nusselt Number External"
+            .ID = 27
             .InletPipeOutputType = 181
             .OutletPipeOutputType = 182
         End With
 
         With PipeProfileParameters(28)
             .Description = "Rayleigh Number External"
+            .ID = 28
             .InletPipeOutputType = 187
             .OutletPipeOutputType = 188
         End With
 
         With PipeProfileParameters(29)
             .Description = "Grashoff Number External"
+            .ID = 29
             .InletPipeOutputType = 185
             .OutletPipeOutputType = 186
         End With
