@@ -10,6 +10,7 @@ Friend Class GuideItem_UC
   Friend Property GuideOriginalWidth As Integer
   Friend Property GuideOriginalCaptionFont As Font
   Friend Property GuideOriginalDescFont As Font
+  Private mScaledCaptionFont As Font
 
   <ComponentModel.Browsable(False)> Friend Property GuideParent As GuideItem_UC
   <ComponentModel.Browsable(False)> Friend Property ID As String
@@ -377,6 +378,7 @@ Friend Class GuideItem_UC
     ' Measured with wrapping at the label width, so long captions report the height of several
     ' lines.
     h = g.MeasureString(lblCaption.Text, lblCaption.Font, lblCaption.Width).Height
+    g.Dispose()
     Return CInt(h + lblCaption.Padding.Top + pnlBorder.Padding.Top + lblCaption.Padding.Bottom)
   End Function
 
@@ -458,7 +460,7 @@ Friend Class GuideItem_UC
         Me.imgLarge.SizeMode = PictureBoxSizeMode.CenterImage
 
         Me.lblCaption.Font = GuideOriginalCaptionFont
-        Me.imgCaption.Visible = True
+        Me.imgCaption.Visible = Me.imgCaption.Image IsNot Nothing
         If lblDescription.Text = "" Then
           Me.lblDescription.Visible = False
           Me.imgLarge.Visible = False
@@ -475,7 +477,10 @@ Friend Class GuideItem_UC
         Dim newSize As Single = GuideOriginalCaptionFont.Size * Me.Width / GuideOriginalWidth
         ' The caption font never goes below 8pt.
         If newSize < 8 Then newSize = 8
-        Me.lblCaption.Font = New Font(GuideOriginalCaptionFont.Name, newSize)
+        Dim oldScaledFont As Font = mScaledCaptionFont
+        mScaledCaptionFont = New Font(GuideOriginalCaptionFont.Name, newSize)
+        Me.lblCaption.Font = mScaledCaptionFont
+        If oldScaledFont IsNot Nothing Then oldScaledFont.Dispose()
         Me.imgLarge.Visible = False
         Me.imgCaption.Visible = False
         Me.lblDescription.Visible = False
