@@ -44,6 +44,12 @@ Friend Class GuideLevel_UC
     Friend Sub GuideClear()
         pnl0.Controls.Clear()
         pnlItems.Controls.Clear()
+        For Each GI As GuideItem_UC In GuideItems
+            GI.Dispose()
+        Next
+        For Each UB As GuideUmbrella_UC In GuideUmbrellas
+            UB.Dispose()
+        Next
         GuideItems.Clear()
         GuideUmbrellas.Clear()
         GuideLevelChildren.Clear()
@@ -167,7 +173,9 @@ Friend Class GuideLevel_UC
         ' First pass finds the tallest caption among the items on the path. The second pass gives
         ' every item that height so the captions line up. If nothing matches, the height is 0.
         For Each gitem As GuideItem_UC In GuideItems
-            gitem.lblCaption.Font = New Font(gitem.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
+            If gitem.lblCaption.Font.Size <> GuideCaptionFontSize OrElse gitem.lblCaption.Font.Style <> FontStyle.Regular OrElse gitem.lblCaption.Font.Unit <> GraphicsUnit.Point Then
+                gitem.lblCaption.Font = New Font(gitem.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
+            End If
             If ArrayContains(Paths, gitem.GuidePath) Then
                 gitem.Visible = True
                 If DockPanelsRight Then
@@ -236,7 +244,9 @@ Friend Class GuideLevel_UC
                 DirectCast(gitem.Parent.Parent, GuideLevel_UC).lblCaption.Text = item.GuideLevelCaption
             End If
 
-            gitem.lblCaption.Font = New Font(gitem.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
+            If gitem.lblCaption.Font.Size <> GuideCaptionFontSize OrElse gitem.lblCaption.Font.Style <> FontStyle.Regular OrElse gitem.lblCaption.Font.Unit <> GraphicsUnit.Point Then
+                gitem.lblCaption.Font = New Font(gitem.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
+            End If
 
             gitem.Visible = GetGuideItemVisibility(gitem)
 
