@@ -8,6 +8,8 @@ Friend Class GuideUmbrella_UC
 
     Friend Property GuideOriginalFont As Font
 
+    Private _guideScaledFont As Font
+
     Friend Property GuideOriginalWidth As Integer
 
     Friend Property GuideCaption As String
@@ -36,13 +38,17 @@ Friend Class GuideUmbrella_UC
             If GuideOriginalFont Is Nothing Or GuideOriginalWidth = 0 Then
                 Return
             Else
+                Dim previousScaledFont As Font = _guideScaledFont
                 If Width = GuideOriginalWidth Then
                     Me.lblCaption.Font = GuideOriginalFont
+                    _guideScaledFont = Nothing
                 Else
                     ' Size scales linearly with width, e.g. 14.25pt at original width 200 becomes
                     ' 28.5pt at width 400.
-                    Me.lblCaption.Font = New Font(GuideOriginalFont.Name, GuideOriginalFont.Size * Width / GuideOriginalWidth)
+                    _guideScaledFont = New Font(GuideOriginalFont.Name, GuideOriginalFont.Size * Width / GuideOriginalWidth)
+                    Me.lblCaption.Font = _guideScaledFont
                 End If
+                If previousScaledFont IsNot Nothing Then previousScaledFont.Dispose()
 
             End If
         Catch ex As Exception
