@@ -129,7 +129,7 @@ Partial Friend Class HeatExchanger
                         & Units_Mod.GetCustomDisplayUnit(1, mvarBaseAreaUnits)
                 Case 3
                     StrArr(LineCount) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " _
-                        & Units_Mod.GetCustomDisplayUnit(1, mvarBaseAreaUnits)
+                        & Units_Mod.GetCustomDisplayUnit(10, mvarBaseAreaUnits)
             End Select
         End If
 
