@@ -344,6 +344,7 @@ Partial Friend Class HeatExchanger
             Case ChangeParamsEnum.prmJctHEXOverallUCalculationMode     'Overall U Calculation Mode OverallUCalculationMode -
                 If HexType >= 1 And HexType <= 6 Then
                     Dim oldValue As String = OverallUCalculationMode
+                    CurrVarInt = OverallUCalculationMode
                     ChangeIntegerValue(ChangeCode, NewIntParam, CurrVarInt, ReturnError)
                     If ReturnError = ChangeObjErrorEnum.chngerrNone Then
                         ' Only modes 0 to 2 are accepted.
