@@ -362,7 +362,7 @@ Partial Friend Class HeatExchanger
             Case Junction.ModelDataEnum.mDHeatTransientValuesPctDependent
                 If ComponentData.ShowTransientFeatures() Then
                     ' The text depends only on whether PctDependentValues is zero.
-                    If PctDependentValues = 0 Then Return "Yes" Else Return "No"
+                    If PctDependentValues = 0 Then Return "No" Else Return "Yes"
                 End If
             Case Junction.ModelDataEnum.mDHeatTransientRepeatTime
                 If ComponentData.ShowTransientFeatures() Then
