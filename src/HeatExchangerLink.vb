@@ -60,7 +60,9 @@ Public Class HeatExchangerLink
         GetStringData(DataString, LenData, VariantType, FathomJctName, IsPresent, True)
         GetIntegerData(DataString, LenData, VariantType, ArrowJctTag, IsPresent)
         GetStringData(DataString, LenData, VariantType, ArrowJctName, IsPresent, True)
-        GetIntegerData(DataString, LenData, VariantType, isLinkValid, IsPresent)
+        Dim ValidText As String = ""
+        GetStringData(DataString, LenData, VariantType, ValidText, IsPresent, True)
+        isLinkValid = CBoolean(ValidText)
 
     End Sub
 
