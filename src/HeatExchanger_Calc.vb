@@ -352,10 +352,10 @@ Partial Friend Class HeatExchanger
 
         Dim Ther2FirstDataValue As Single = TransientData(1).YValue(SpecCheckIndex, 1)
         Dim Ther2InterpData As Single = TransientData(1).GetInterpolatedValue(TimeValue, 1)
-        Dim Ther2LastDataValue As Single = TransientData(1).YValue(TransientData(0).NumDataPoints, 1)
+        Dim Ther2LastDataValue As Single = TransientData(1).YValue(TransientData(1).NumDataPoints, 1)
         Dim InletTemp2FirstDataValue As Single = TransientData(1).YValue(SpecCheckIndex, 2)
         Dim InletTemp2InterpData As Single = TransientData(1).GetInterpolatedValue(TimeValue, 2)
-        Dim InletTemp2LastDataValue As Single = TransientData(1).YValue(TransientData(0).NumDataPoints, 2)
+        Dim InletTemp2LastDataValue As Single = TransientData(1).YValue(TransientData(1).NumDataPoints, 2)
 
         'check value against steady-state only if TDF that applies for their entire interval
         '   (for RTS and TDF that varies with time, we will check in FirstDataValueWithinSteadyFlowPeriod function!)
