@@ -123,7 +123,7 @@ Partial Friend Class HeatExchanger
                 ' example, 50 tubes, 2 passes and 5 plugged give TotalNumTubes 100 and
                 ' PctBlockedTubes 5 / 50 * 100 = 10.
                 TotalNumTubes = NumTubes * NumPasses
-                PctBlockedTubes = CSng(NumPlugged / NumTubes * 100.0#)
+                If NumTubes <> 0 Then PctBlockedTubes = CSng(NumPlugged / NumTubes * 100.0#) Else PctBlockedTubes = 0.0#
             Else 'linecomplex
                 GetIntegerData(DataString, IPos, SepType, TotalNumTubes, ErrFlag)
                 GetIntegerData(DataString, IPos, SepType, NumPasses, ErrFlag)
