@@ -383,6 +383,11 @@ Partial Friend Class HeatExchanger_Form
 
             With JctObj(CurrentJctIndex)
                 PrevRawDataFile = .RawDataFileName
+                PrevHeatRateDataFile = .JHeatExch.HeatRateRawDataFileName
+
+                If ((.JHeatExch.HeatRateRawDataFileName <> FormJctObj.JHeatExch.HeatRateRawDataFileName) And (Not (EmptyString(.JHeatExch.HeatRateRawDataFileName)))) Then
+                    RawDataManager.RemoveRawDataReference(.JHeatExch.HeatRateRawDataFileName, .Number, ScenarioMgr.CurrentNumber)
+                End If
 
                 ' The old raw data reference is removed before CopyMeFrom overwrites the file
                 ' name. PrevRawDataFile keeps the old name for the reference change further down.
@@ -412,12 +417,6 @@ Partial Friend Class HeatExchanger_Form
             End If
 
             With JctObj(CurrentJctIndex)                       'Handle Raw Data File
-                PrevHeatRateDataFile = .JHeatExch.HeatRateRawDataFileName
-
-                If ((.JHeatExch.HeatRateRawDataFileName <> FormJctObj.JHeatExch.HeatRateRawDataFileName) And (Not (EmptyString(.JHeatExch.HeatRateRawDataFileName)))) Then
-                    RawDataManager.RemoveRawDataReference(.JHeatExch.HeatRateRawDataFileName, .Number, ScenarioMgr.CurrentNumber)
-                End If
-
                 .CopyMeFrom(FormJctObj, 2)
             End With
 
