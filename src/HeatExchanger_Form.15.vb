@@ -193,7 +193,7 @@ Partial Class HeatExchanger_Form
                 ' only for the types listed below.
                 .TextMatrix(1, 2) = "100"
                 Select Case HexEnum
-                    Case HexEnum.HexTemperatureStagRise, HexEnum.HexEnthalpyStagRise, HexEnum.HexControlledDischargeTempStag, HexEnum.HexControlledDischargeTempStatic, HexEnum.HexParallelFlow, HexEnum.HexCrossFlowBothUnmixed
+                    Case HexEnum.HexParallelFlow, HexEnum.HexCounterFlow, HexEnum.HexCrossFlowBothUnmixed, HexEnum.HexCrossFlowSystemMixed, HexEnum.HexCrossFlowSecondaryMixed, HexEnum.HexShellOnePassTubeTwoPass, HexEnum.HexShellTwoPassTubeFourPass
                         .TextMatrix(1, 3) = "100"
                     Case Else
 
