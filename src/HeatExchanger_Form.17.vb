@@ -220,7 +220,7 @@ Partial Class HeatExchanger_Form
         If Not IsNumeric(CellText) Then
 
             Dim IconSize As New Size(16, 16)
-            Dim X As Integer = e.Bounds.Left - IconSize.Width + 10
+            Dim X As Integer = e.Bounds.Right - IconSize.Width - 10
             Dim Y As Integer = e.Bounds.Top + (e.Bounds.Height - IconSize.Height) / 2
             Dim Where As New Rectangle(X, Y, IconSize.Width, IconSize.Height)
             e.Graphics.DrawImage(My.Resources.aft16_AnalysisSetup_Undefined, Where)
