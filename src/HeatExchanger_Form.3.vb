@@ -619,6 +619,7 @@ Partial Friend Class HeatExchanger_Form
             ' With no base area type selected, both the units and the value are cleared.
             If CMB_BaseAreaType.SelectedIndex < 0 Then
                 CMB_UserBaseAreaUnits.BindStart()
+                CMB_UserBaseAreaUnits.BindEnd()
                 TXT_UserBaseArea.Text = ""
             Else
 
@@ -627,6 +628,7 @@ Partial Friend Class HeatExchanger_Form
                     ' cleared and disabled.
                     Case JctBaseAreaTypesEnum.bCustom, JctBaseAreaTypesEnum.bcurrentLarger, JctBaseAreaTypesEnum.bUpstreamPipe, JctBaseAreaTypesEnum.bDwnstrPipe
                         CMB_UserBaseAreaUnits.BindStart()
+                        CMB_UserBaseAreaUnits.BindEnd()
                         TXT_UserBaseArea.Text = ""
                         CMB_UserBaseAreaUnits.Enabled = False
                         EnableTextBox(TXT_UserBaseArea, False, True, False)
@@ -653,7 +655,6 @@ Partial Friend Class HeatExchanger_Form
                 End Select
 
             End If
-        CMB_BaseAreaType.BindEnd()
 		' The spec window's base area is updated whatever type was picked, including none.
 		Call SetBaseAreaOnSpecWindow(Me)
 
