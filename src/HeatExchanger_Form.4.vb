@@ -563,7 +563,8 @@ Err_:
                 .ColAlignment(0) = AlignmentSettings.flexAlignRightCenter : .ColAlignment(1) = AlignmentSettings.flexAlignLeftCenter
                 ' Sets cell data 1 in column 1 of rows 0, 1 and 3: flow parameter, flow units and
                 ' heat rate units. Row 3 exists only for the polynomial and raw data fits.
-                .Cell(CellPropertySettings.flexcpData, 0, 1, 0, 1) = 1 : .Cell(CellPropertySettings.flexcpData, 1, 1, 1, 1) = 1 : .Cell(CellPropertySettings.flexcpData, 3, 1, 3, 1) = 1
+                .Cell(CellPropertySettings.flexcpData, 0, 1, 0, 1) = 1 : .Cell(CellPropertySettings.flexcpData, 1, 1, 1, 1) = 1
+                If .Rows > 3 Then .Cell(CellPropertySettings.flexcpData, 3, 1, 3, 1) = 1
             End With
 
         End If
