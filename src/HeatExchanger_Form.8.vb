@@ -90,9 +90,9 @@ Partial Friend Class HeatExchanger_Form
             ' The message label passed to the heat raw data check depends on which heat transfer
             ' option is selected.
             If OPT_VariableWithFlowOverallU.Checked = True Then
-                ComponentData.CheckRawData(TempHeatRawDataObj, GetLanguageString(INT_HX_SPECWIN_LBL_VARIABLEHEATRATE), TempHeatRawDataOverwrite, FormJctObj.Number)
-            Else
                 ComponentData.CheckRawData(TempHeatRawDataObj, GetLanguageString(INT_HX_SPECWIN_LBL_VARIABLEU), TempHeatRawDataOverwrite, FormJctObj.Number)
+            Else
+                ComponentData.CheckRawData(TempHeatRawDataObj, GetLanguageString(INT_HX_SPECWIN_LBL_VARIABLEHEATRATE), TempHeatRawDataOverwrite, FormJctObj.Number)
             End If
             If TempHeatRawDataOverwrite = -1 Then
                 TempHeatRawDataOverwrite = 0
