@@ -155,8 +155,8 @@ ErrHandler:
         End Get
         Set(ByVal UnitsString As String)
             If UnitsString = mvarSolverThicknessUnits Then Exit Property
+            mvarSolverThicknessUnits = UnitsString
             If UnitsExist(mvarSolverThicknessUnits) Then
-                mvarSolverThicknessUnits = UnitsString
                 mvarSolverThicknessFeet = mvarSolverThickness * Convert_To_Feet(mvarSolverThicknessUnits)
             End If
         End Set
