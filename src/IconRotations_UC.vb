@@ -32,7 +32,7 @@ Friend Class IconRotations_UC
             ' Commas are removed because the icon string is comma-separated. Each line break
             ' becomes " & vbcrlf & " so the generated source line keeps one string literal, e.g.
             ' "A" + CRLF + "B" becomes A" & vbcrlf & "B.
-            s = tText.Text.Trim.Replace(",", "").Replace(vbCrLf, """ & vbcrlf & """) & ","
+            s = tText.Text.Trim.Replace(",", "").Replace("""", """""").Replace(vbCrLf, """ & vbcrlf & """) & ","
             ' A non-numeric offset is written as 0. CInt rounds, so "2.6" gives 3.
             If IsNumeric(tx.Text) Then
                 s &= CInt(tx.Text) & ","
