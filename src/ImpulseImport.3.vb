@@ -359,7 +359,7 @@ Partial Module ImpulseImport
             '   lower left corner of the symbol.
             '--------------------------------------------------------------------------------------
             .CenterX = ConvertTwipsToPixelsX(XPos) + LocalJctObj.GoJunction.Image.Image.Size.Width / 2
-            .CenterY = ConvertTwipsToPixelsX(YPos) + LocalJctObj.GoJunction.Image.Image.Size.Height / 2
+            .CenterY = ConvertTwipsToPixelsY(YPos) + LocalJctObj.GoJunction.Image.Image.Size.Height / 2
 
             ' The VR label values hold offsets and are made absolute here. This comes after the
             ' centre is set, so Left and Top are read after the junction has been positioned.
