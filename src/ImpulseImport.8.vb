@@ -307,7 +307,7 @@ Partial Module ImpulseImport
                 BuildJctTypeScenarioDataPump = BuildJctTypeScenarioDataPump.Substring(0, StartEntryPos) & ToSTR(ScNumPumpConfigs)
                 'now need to reset the scenario and parent data positions to skip over these data again
                 IPos = SaveIniScenPos
-                For ii = 1 To ScNumPumpConfigs
+                For ii = 1 To Math.Abs(ScNumPumpConfigs)
                     PumpConfig.ParseData(ScenarioString, IPos, SepType, ScenarioDataVer, ScIntegerData1)
                     BuildJctTypeScenarioDataPump = BuildJctTypeScenarioDataPump & PumpConfig.BuildData(9999)
                 Next ii
