@@ -61,8 +61,10 @@ Friend Class IterationHistory_Form
                 strCopied = strCopied & vbCrLf & .Clip
             Next i
             ' Puts the cursor back on the first data row once the selection loop is done.
-            .Row = 1
-            .Col = 1
+            If .Rows > 1 Then
+                .Row = 1
+                .Col = 1
+            End If
             .Visible = True
         End With
 
@@ -88,6 +90,7 @@ Friend Class IterationHistory_Form
         ' overwrites any existing file.
         FileOpen(intFile, "History.txt", OpenMode.Output)
 
+        Try
         With GRD_History
             .Visible = False
             strCopied = Clean_String(.TextMatrix(0, 0), Nothing)
@@ -105,12 +108,15 @@ Friend Class IterationHistory_Form
                 .ColSel = .Cols - 1
                 PrintLine(intFile, .Clip)
             Next i
-            .Row = 1
-            .Col = 1
+            If .Rows > 1 Then
+                .Row = 1
+                .Col = 1
+            End If
             .Visible = True
         End With
-
-        FileClose(intFile)
+        Finally
+            FileClose(intFile)
+        End Try
 
         strCopied = ""
         Cursor.Current = System.Windows.Forms.Cursors.Default
