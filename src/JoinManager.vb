@@ -122,6 +122,9 @@ Module JoinPipes
             If NearRealNumbers(p1Slope, p2Slope, 0.99) AndAlso p1.NumLengthSegments <= 1 AndAlso p2.NumLengthSegments <= 1 OrElse GetAppNumber("") = 6 OrElse GetAppNumber("") = 20 Then
                 'make single pipe by extending the first length segment
                 p1.LengthSegmentLength(1) += p2.LengthSegmentLength(1) * GetConversionFactor(0, p2.LengthUnits, p1.LengthUnits)
+                For i = 2 To p2.NumLengthSegments
+                    p1.LengthSegmentLength(1) += p2.LengthSegmentLength(i) * GetConversionFactor(0, p2.LengthUnits, p1.LengthUnits)
+                Next
                 ' The feet value is recomputed after the native-unit length changes so the two
                 ' stay in step.
                 p1.LengthSegmentLengthFeet(1) = p1.LengthSegmentLength(1) * GetConversionFactor(0, p1.LengthUnits, "feet")
