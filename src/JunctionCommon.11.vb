@@ -196,7 +196,7 @@ Partial Friend Class JunctionCommon
                                 NewConstraintIndex = JctConstraints.GetConstraintSetIndex(.ConstraintName(j))
                                 If NewConstraintIndex > 0 Then
                                     If JctConstraints.IsRelevantConstraintSet(JctType, JctConstraints.ConstraintSet(NewConstraintIndex)) Then
-                                        Call SpecificJunctionType.AddConstraint.SpecificJunctionType.ConstraintName(j)
+                                        Call SpecificJunctionType.AddConstraint(.ConstraintName(j))
                                     End If
                                 End If
                             End With
