@@ -367,7 +367,7 @@ Partial Friend Class JunctionCommon
 		ReDim mvarPropDefString(mvarNumPropDefs)
 		ReDim mvarPropDefStatus(mvarNumPropDefs)
 
-		mvarInternalType.GetPropertyDefinedString(-2, 0, False, "")
+		If Not (mvarInternalType Is Nothing) Then mvarInternalType.GetPropertyDefinedString(-2, 0, False, "")
 
 		'Check the elevation property
 		mvarPropDefString(mvarNumPropDefs) = "Elevation"
