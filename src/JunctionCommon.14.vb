@@ -24,6 +24,7 @@ Partial Friend Class JunctionCommon
 		Dim ListIndex As Integer
 		Dim NowClosed As Boolean
 		Dim NotNeeded As Integer
+		Dim FoundIndex As Integer
 
 		RemovePipe = 0
 
@@ -85,6 +86,7 @@ Partial Friend Class JunctionCommon
 					End If
 
 					PipeFound = True
+					FoundIndex = ListIndex
 				Else
 					' Shift pipe values in arrays
 					If PipeFound Then
@@ -101,7 +103,7 @@ Partial Friend Class JunctionCommon
 
 				' Counts the remaining branch pipes that are closed.
 				If JctType = JunctionTypeEnum.BRANCH Then
-					If System.Math.Abs(mvarPipeNumber(ListIndex)) = System.Math.Abs(PipeTag) Or mvarPipeNumber(ListIndex) = 0 Then
+					If ListIndex = FoundIndex Or mvarPipeNumber(If(PipeFound, ListIndex - 1, ListIndex)) = 0 Then
 						'do nothing
 					Else
 						If PipeFound Then
@@ -308,7 +310,7 @@ NextOldPipeIndex:
 
 				If IsExtraPipe Then
 					If System.Math.Abs(HoldPipeNumber(Counter)) > 0 Then
-						SomethingChanged = RemovePipe(HoldPipeNumber(Counter), FromLoad, False)
+						SomethingChanged = SomethingChanged Or CBool(RemovePipe(HoldPipeNumber(Counter), FromLoad, False))
 					End If
 				End If
 			Next Counter
