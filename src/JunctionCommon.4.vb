@@ -191,10 +191,10 @@ Friend Partial Class JunctionCommon
                                     mvarEventValueSolver(TransIndex) = Units_Mod.ConvertPressure(.EventValue(TransIndex), .EventValueUnits(TransIndex), Units_Mod.UnitFamily(UnitsType.unitsPressPSI).BaseUnit, TransValue)
                                 Case eventEnum.eventReservoirGasMass
                                     mvarEventValueSolver(TransIndex) = .EventValue(TransIndex) * Units_Mod.GetConversionFactor(UnitsType.unitsMassLbm, .EventValueUnits(TransIndex), Units_Mod.UnitFamily(UnitsType.unitsMassLbm).BaseUnit)
-                                    mvarEventFirstObjectIndex(TransIndex) = PipeIndexFromTag(mvarEventFirstObject(TransIndex))
+                                    mvarEventFirstObjectIndex(TransIndex) = JctIndexFromTag(mvarEventFirstObject(TransIndex))
                                 Case eventEnum.eventReservoirTemperature
                                     mvarEventValueSolver(TransIndex) = Units_Mod.ConvertTemperature(.EventValue(TransIndex), .EventValueUnits(TransIndex), Units_Mod.UnitFamily(UnitsType.unitsTempF).BaseUnit)
-                                    mvarEventFirstObjectIndex(TransIndex) = PipeIndexFromTag(mvarEventFirstObject(TransIndex))
+                                    mvarEventFirstObjectIndex(TransIndex) = JctIndexFromTag(mvarEventFirstObject(TransIndex))
                                 Case eventEnum.eventMassFlow
                                     mvarEventValueSolver(TransIndex) = .EventValue(TransIndex) * Units_Mod.GetConversionFactor(UnitsType.unitsMassFlow, .EventValueUnits(TransIndex), Units_Mod.UnitFamily(UnitsType.unitsMassFlow).BaseUnit)
                                     mvarEventFirstObjectIndex(TransIndex) = PipeIndexFromTag(mvarEventFirstObject(TransIndex))
