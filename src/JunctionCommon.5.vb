@@ -82,7 +82,7 @@ Partial Friend Class JunctionCommon
             Dim vdata As Boolean
             Dim CdAOrCv As Double
             Dim PipeFlowFlag As Double
-            Dim press As Double, temp As Double, gamma As Double
+            Dim press As Double, temp As Double
             Dim rhos As Single, z As Double
 
             ' Without CalcCdA this only returns the value stored by CdASolverSet, and nothing is
@@ -198,7 +198,7 @@ Partial Friend Class JunctionCommon
                 ' This is gamma scaled to 1.4, so it is 1 for gamma = 1.4; gamma = 1.3 gives about
                 ' 0.929.
                 lcpVal = lTemp / 1.4
-                CdASolver = CommonNumbers.Sqrt(Math.Abs(lbVal)) / MachFunction(1, lTemp, z, OutputRg) / laVal * CdAOrCv * 0.667 * gamma * CommonNumbers.Sqrt(lcpVal * PipeFlowFlag * press * rhos)
+                CdASolver = CommonNumbers.Sqrt(Math.Abs(lbVal)) / MachFunction(1, lTemp, z, OutputRg) / laVal * CdAOrCv * 0.667 * 63.3 * CommonNumbers.Sqrt(lcpVal * PipeFlowFlag * press * rhos)
                 CdASolver = CdASolver / 3600
 
             End If
