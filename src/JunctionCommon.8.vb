@@ -296,12 +296,12 @@ Partial Friend Class JunctionCommon
                     End If
                 Case 7
                     If CommonStrings.UnitsExist(InitialTemperatureUnits) Then
-                        ' Tanks write the stored temperature unit text as it is, while other types
-                        ' map it through GetCustomDisplayUnit with family 7. Elevation and
+                        ' Tanks and other types both map the stored temperature unit through
+                        ' GetCustomDisplayUnit with family 7. Elevation and
                         ' pressure make the same call in both branches.
                         If LocalJctType = GlobalDeclarations.JunctionTypeEnum.TANK Then
                             TempStr = CommonNumbers.FormattedNumber(InitialTemperature, InitialTemperature, InitialTemperature, ComponentData.OutputData.Digits)
-                            GridString.Append(vbTab & TempStr & vbTab & mvarInitialTemperatureUnits)
+                            GridString.Append(vbTab & TempStr & vbTab & Units_Mod.GetCustomDisplayUnit(7, InitialTemperatureUnits))
                         Else
                             TempStr = CommonNumbers.FormattedNumber(InitialTemperature, InitialTemperature, InitialTemperature, ComponentData.OutputData.Digits)
                             GridString.Append(vbTab & TempStr & vbTab & Units_Mod.GetCustomDisplayUnit(7, InitialTemperatureUnits))
