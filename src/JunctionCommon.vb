@@ -223,6 +223,7 @@ PipeErr:
         DownPipeEndPoint = 1
         If mvarNumberOfPipes = 1 Then
             UpPipeIndex = mvarPipeIndex(1)
+            If UpPipeIndex = 0 Then UpPipeIndex = PipeIndexFromTag(mvarPipeNumber(1))
             UpPipeEndPoint = SolveMod.FindPipeEndpoint(UpPipeIndex, JctIndex)
         Else
             For i = 1 To mvarNumberOfPipes
@@ -697,6 +698,7 @@ ErrHandler:
             'quit without action if the new number is the same as the
             'old, since there is nothing to change.
             If Value = mvarNumber Then Exit Property
+            oldnum = mvarNumber
 
             ' During loading, the tag registers, scenarios, graphs, bookmarks, groups, raw data
             ' and linked objects are not remapped. The pipe tags, design alerts, layering and PFA
