@@ -19,7 +19,7 @@ Class JunctionLabelData
     End Sub
 
     ''' <summary>
-    ''' Returns True only when both runtime types match and every public property read by reflection
+    ''' Returns True only when both runtime types match and every instance property read by reflection
     ''' compares equal. Different types, or only one argument being Nothing, give False.
     ''' </summary>
     Public Function compare(ByVal obj1 As Object, ByVal obj2 As Object) As Boolean
@@ -37,7 +37,8 @@ Class JunctionLabelData
         Dim isequal As Boolean = True
 
         If objType1 = objType2 Then
-            Dim propInfo = obj1.GetType().GetProperties
+            If obj1 Is Nothing Then Return True
+            Dim propInfo = obj1.GetType().GetProperties(System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.NonPublic)
             For Each pi As System.Reflection.PropertyInfo In propInfo
                 Dim value1 = pi.GetValue(obj1, Nothing)
                 Dim value2 = pi.GetValue(obj2, Nothing)
