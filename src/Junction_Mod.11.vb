@@ -474,6 +474,7 @@ Partial Module Junction_Mod
                 TimeOffset = CSingle(dlg.TXT_Name.Text, False, False)
             End If
         End If
+        dlg.Dispose()
         Cursor.Current = Cursors.Default
 
         Dim StartDrop As New List(Of Single)
@@ -481,7 +482,7 @@ Partial Module Junction_Mod
 
         With Grid1
 
-            For Irow = 1 To .Rows
+            For Irow = 1 To .Rows - 1
                 If Not String.IsNullOrEmpty(.TextMatrix(Irow, 1)) Then
                     ' Only the first row whose time is 0 is captured. Its multipliers are kept so
                     ' that, after every time is shifted, a copy of that row can be put back at
@@ -498,7 +499,7 @@ Partial Module Junction_Mod
                 End If
             Next Irow
 
-            If StartDropSwitch Then
+            If StartDropSwitch AndAlso TimeOffset <> 0 Then
 
                 ResetMaxGridRowsOnDataLoad(Grid1, Grid1.Rows, 1, False)
 
@@ -618,9 +619,10 @@ Partial Module Junction_Mod
         ClipForm.ShowPumpFormat(tempFileName, HeadingStr)
         ClipForm.ShowDialog()
         ' Cancelling the format dialog leaves the grid unchanged.
-        If ClipForm.DialogResult = DialogResult.Cancel Then Exit Sub
+        If ClipForm.DialogResult = DialogResult.Cancel Then ClipForm.Dispose() : Exit Sub
         Dim ImportFormat As Integer = ClipForm.Separator
         Dim ClipRemoveFirst As Boolean = ClipForm.IgnoreFirstLine
+        ClipForm.Dispose()
 
         StartLineNumber = -1
 
