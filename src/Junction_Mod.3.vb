@@ -45,8 +45,8 @@ Partial Module Junction_Mod
             End If
         Next
 
-        'Now, see if the user is selecting a multiconditional - If so dont remove the panel
-        If EventPanel_UC Is Nothing Then
+        'Now, remove any existing panel so that a multiconditional selection builds a fresh one
+        If EventPanel_UC IsNot Nothing Then
             LocalFrame.Controls.Remove(EventPanel_UC)
         End If
 
