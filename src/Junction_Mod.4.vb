@@ -327,6 +327,7 @@ Partial Module Junction_Mod
                 If UnitsExist(.LastElevationUnits) Then
                     UnitsIndex = ElevCombo.RENVEVIAListGetIndex(.LastElevationUnits)
                     If UnitsIndex >= 0 Then
+                        ElevCombo.SelectedIndex = UnitsIndex
                         ElevText.Text = ToSTR(.LastElevation)
                     End If
                 End If
@@ -696,6 +697,7 @@ ErrorMessage:
 
             End With
         End With
+        NominalID_Form.Dispose()
     End Sub
 
     Friend Sub LossControlArrangement(ByRef LocalForm As iCommonJunctionForm, ByRef ControlState As Integer)
