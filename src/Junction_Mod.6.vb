@@ -202,6 +202,7 @@ FindNextJct_Finished:
 
         ShapeFileIndex = FreeFile()
         FileOpen(ShapeFileIndex, ImportFileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        Try
 
         If IgnoreFirstLine Then
             LineOfData = LineInput(ShapeFileIndex)
@@ -303,7 +304,10 @@ FindNextJct_Finished:
         End With
         ' Grid sizing is redone only when rows were added.
         If AdjustIndexValues Then SizeGridGenericTopBottomRowsOnly(GRD_Data, 10, 0)
-        FileClose(ShapeFileIndex)
+        Finally
+            GRD_Data.Visible = True
+            FileClose(ShapeFileIndex)
+        End Try
         ErrorFlag = 0
 
     End Sub
@@ -648,7 +652,9 @@ ZeroAngle:
 
         '*** Finally get the rD ratio i.e. bilinear interpolation of 2 angular values
 
-        If TempSingleData(1, 0, 0, 0) <> -1.0 Then
+        If TempSingleData(1, 0, 0, 0) <> -1.0 And TempSingleData(0, 0, 0, 0) = -1.0 Then
+            TempSingleData(0, 0, 0, 0) = TempSingleData(1, 0, 0, 0)
+        ElseIf TempSingleData(1, 0, 0, 0) <> -1.0 Then
             Dim Angle1 As Single = TempSingleData(0, 0, 0, 0)
             Dim RDratio1 As Single = TempSingleData(0, 1, 0, 0)
             Dim Angle2 As Single = TempSingleData(1, 0, 0, 0)
@@ -828,9 +834,9 @@ ZeroAngle:
         ' Upstream and downstream ratios within 1% of each other are treated as equal, and the
         ' single-ratio form is used.
         If UpStreamAreaRatio > 0.99 * DownStreamAreaRatio And UpStreamAreaRatio < 1.01 * DownStreamAreaRatio Then
-            K_Orifice = (((1 - UpStreamAreaRatio) + Sqrt(x) * ((1 - UpStreamAreaRatio) ^ 0.75)) ^ 2) * UpStreamAreaRatio ^ -2
+            K_Orifice = (((1 - UpStreamAreaRatio) + Sqrt(x) * ((1 - UpStreamAreaRatio) ^ 0.375)) ^ 2) * UpStreamAreaRatio ^ -2
         Else
-            K_Orifice = (x * ((1 - UpStreamAreaRatio) ^ 0.75) + (1 - DownStreamAreaRatio) ^ 2 + 2 * (1 - DownStreamAreaRatio) * Sqrt(x * (1 - UpStreamAreaRatio) ^ 0.375)) * UpStreamAreaRatio ^ -2
+            K_Orifice = (x * ((1 - UpStreamAreaRatio) ^ 0.75) + (1 - DownStreamAreaRatio) ^ 2 + 2 * (1 - DownStreamAreaRatio) * Sqrt(x) * (1 - UpStreamAreaRatio) ^ 0.375) * UpStreamAreaRatio ^ -2
         End If
 
         '**** Finally rescale the K value to the base area from UpStream to DownStream
