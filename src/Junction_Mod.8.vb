@@ -222,7 +222,7 @@ Try_Next_Enums:
                             If UnitsExist(.NonCylinderDimension1Units) Then
                                 ' Area is pi/4 times dimension 1 squared less the scaled dimension
                                 ' 2 squared, reported in dimension 1's units.
-                                TempArea = CSng(0.785398175 * (.NonCylinderDimension1 ^ 2 - (Convert_From_Feet(.NonCylinderDimension1Units) * Convert_To_Feet(.NonCylinderDimension2Units) * .NonCylinderDimension2 ^ 2)))
+                                TempArea = CSng(0.785398175 * (.NonCylinderDimension1 ^ 2 - (Convert_From_Feet(.NonCylinderDimension1Units) * Convert_To_Feet(.NonCylinderDimension2Units) * .NonCylinderDimension2) ^ 2))
                                 GetBaseArea(.NonCylinderDimension1Units, TempArea, TempUnits)
                             Else
                                 TempArea = 0.0!
