@@ -790,6 +790,7 @@ Friend Class Language
         ' language.
         If OutputLanguage = LanguageNames.UserSpecified Then
             'first open the Dat file to read the user language table
+            LanguageFileFullContents.Clear()
             OpenLangFile(DatFileError)
             ' OpenLangFile leaves DatFileError non-empty unless it read at least one line.
             If Not String.IsNullOrEmpty(DatFileError) Then
@@ -808,6 +809,8 @@ Friend Class Language
                     'read each of the translated strings from the data file into the memory table
                     'This will not include the OutPut Params table
                     ReadAndAddPhraseTranslationsForGroup(sGroupHeading, i)
+                    ' A missing heading switches the language to English, so the load stops there.
+                    If OutputLanguage <> LanguageNames.UserSpecified Then Return False
                 End If
             Next i
 
@@ -820,11 +823,13 @@ Friend Class Language
                     'Just make sure a condition resulting in a zero length string is detected
                 Else
                     ReadAndAddOutputPhraseTranslationsForGroup(OutputParamGroupHeader)
+                    If OutputLanguage <> LanguageNames.UserSpecified Then Return False
                 End If
             Next OutputParam
 
             'Internal pipes output params get special treatment
             ReadAndAddOutputPhraseTranslationsForGroup("[Internal Pipes]", 3)
+            If OutputLanguage <> LanguageNames.UserSpecified Then Return False
 
             'Add the completed phrase tables to the language data set
             LanguageData.Tables.Add(LanguageTranslationTable)
@@ -959,8 +964,8 @@ Friend Class Language
                 FORMMenus.tb_Options_language_UserSpecified.Checked = False
 
             Else
-                'if user file doesn't exist, reset language
-                OutputLanguage = LanguageNames.English
+                'if user file doesn't exist and the user language is selected, reset language
+                If mvarOutputLanguage = LanguageNames.UserSpecified Then OutputLanguage = LanguageNames.English
             End If
         ElseIf mvarOutputLanguage = LanguageNames.UserSpecified Then
 
@@ -1019,9 +1024,9 @@ Friend Class Language
         Dim sLineIn As String
         Dim FileNum As Integer
 
-        ' UserFileName is opened as given, not through BuildFilePath.
+        ' UserFileName is opened from the application folder through BuildFilePath.
         FileNum = newFreeFile()
-        FileOpenText = NewFileOpen(FileNum, UserFileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared, Nothing)
+        FileOpenText = NewFileOpen(FileNum, BuildFilePath(UserFileName, 1, 0), OpenMode.Input, OpenAccess.Default, OpenShare.Shared, Nothing)
 
 
         Dim iPhraseLen As Integer
@@ -1114,9 +1119,9 @@ Friend Class Language
         End If
 
         HeadingLoc = LanguageFileFullContents.IndexOf(Heading) + 1
-        ' Reading stops at the next line that starts with "[" (the next heading) or near the end
+        ' Reading stops at the next line that starts with "[" (the next heading) or at the end
         ' of the file.
-        While Not (HeadingLoc >= LanguageFileFullContents.Count - 1 OrElse LanguageFileFullContents(HeadingLoc).StartsWith("["))
+        While Not (HeadingLoc >= LanguageFileFullContents.Count OrElse LanguageFileFullContents(HeadingLoc).StartsWith("["))
             If (String.IsNullOrWhiteSpace(LanguageFileFullContents(HeadingLoc))) Then
                 'ignore blank lines
                 HeadingLoc += 1
@@ -1165,7 +1170,7 @@ Friend Class Language
         End If
 
         Dim HeadingLoc As Integer = LanguageFileFullContents.IndexOf(Heading) + 1
-        While Not (HeadingLoc >= LanguageFileFullContents.Count - 1 OrElse LanguageFileFullContents(HeadingLoc).StartsWith("["))
+        While Not (HeadingLoc >= LanguageFileFullContents.Count OrElse LanguageFileFullContents(HeadingLoc).StartsWith("["))
             If (String.IsNullOrWhiteSpace(LanguageFileFullContents(HeadingLoc))) Then
                 'ignore blank lines
                 HeadingLoc += 1
@@ -1234,8 +1239,7 @@ Friend Class Language
 
         Dim ErrMessage As New StringBuilder
         ' Every call shows a message box and sets the language to English. This includes the
-        ' per-heading calls made while a DAT file is being read, and loading still carries on
-        ' after them.
+        ' per-heading calls made while a DAT file is being read; LoadTranslationTables then stops.
         If FileNotFound Then
             ErrMessage.Append("The following file was not found in the application directory: '").Append(GetLanguageFileName(mvarOutputLanguage, ".XML")).AppendLine("'")
             ErrMessage.Append("While ").AppendLine(ErrLocation)
