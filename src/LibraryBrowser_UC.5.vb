@@ -52,10 +52,11 @@ Partial Public Class LibraryBrowser_UC
         Options.Text = "Select Library"
         Options.ShowDialog()
         ' Cancelling the dialog leaves every library and file untouched.
-        If Options.Cancelled Then Exit Sub
+        If Options.Cancelled Then Options.Dispose() : Exit Sub
 
         'Get destination library
         Dim DestinationLibrary As String = Options.LST_Results.SelectedItem
+        Options.Dispose()
         'Expand the destination node for visibility only, otherwise we've lost focus on root node
         Me.TVW_LibrariesConnected.Nodes(DestinationLibrary).ExpandAll()
 
@@ -70,7 +71,7 @@ Partial Public Class LibraryBrowser_UC
                 ' no header node of that type yet, so the new header can be checked again after
                 ' the reload. Header node names are the content type text plus "s", e.g. "Pipe
                 ' Material" gives "Pipe Materials".
-                If TVW_LibrariesConnected.Nodes(DestinationLibrary).Checked And TVW_LibrariesConnected.Nodes(DestinationLibrary).Nodes(GetContentTypeText(ContentType) & "s") Is Nothing Then
+                If ContentType <> ContentType.Cost AndAlso TVW_LibrariesConnected.Nodes(DestinationLibrary).Checked And TVW_LibrariesConnected.Nodes(DestinationLibrary).Nodes(GetContentTypeText(ContentType) & "s") Is Nothing Then
                     SourceLibraries.Add(ContentType)
                 End If
                 ' Despite its name, this is the destination library's node data. Its FileSource
