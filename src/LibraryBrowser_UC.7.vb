@@ -33,9 +33,9 @@ Partial Public Class LibraryBrowser_UC
             Exit Sub
         End If
 
-        ' The test is case-sensitive and matches ".mcd" anywhere in the path, not only as the
+        ' The test ignores letter case and matches ".mcd" anywhere in the path, not only as the
         ' extension.
-        If InFile.IndexOf(".mcd") >= 0 Then
+        If InFile.IndexOf(".mcd", StringComparison.OrdinalIgnoreCase) >= 0 Then
             IsMeansDataFile = True
         Else
             IsMeansDataFile = False
