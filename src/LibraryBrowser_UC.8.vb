@@ -57,7 +57,7 @@ Partial Public Class LibraryBrowser_UC
             If nodeContent.ContentType = -1 Then
                 'Handle the "Others"
                 For Each subNode As TreeNode In CheckingNode.Nodes
-                    ConnectedContents.Add(subNode.Name)
+                    CheckingContents.Add(subNode.Name)
                 Next
             Else
                 CheckingContents.AddRange(GetContentNames(nodeContent.ContentType, LibraryContents(nodeContent.FileSource)(nodeContent.ContentType)))
@@ -92,9 +92,9 @@ Partial Public Class LibraryBrowser_UC
 
             For Each trvNode As TreeNode In TVW_LibrariesConnected.Nodes
                 'Skip over unchecked libraries and the library the node is from
-                If trvNode.Checked = True AndAlso trvNode.Name <> CheckingNode.Parent.Name Then
+                If trvNode.Checked = True AndAlso trvNode.Name <> CheckingNode.Parent.Parent.Name Then
                     Dim NodeInfo As NodeData = CType(trvNode.Tag, NodeData)
-                    If trvNode.Nodes.Item(CheckingNode.Name) IsNot Nothing AndAlso trvNode.Nodes.Item(CheckingNode.Name).Checked Then
+                    If trvNode.Nodes.Item(CheckingNode.Parent.Name) IsNot Nothing AndAlso trvNode.Nodes.Item(CheckingNode.Parent.Name).Checked Then
                         If nodeContent.ContentType = -1 Then
                             'Handle the "Others"
                             If trvNode.Nodes.Item("Cost") IsNot Nothing Then
@@ -113,7 +113,7 @@ Partial Public Class LibraryBrowser_UC
 
             If nodeContent.ContentType = -1 Then
                 'Handle the "Others"
-                ConnectedContents.Add(CheckingNode.Name)
+                CheckingContents.Add(CheckingNode.Name)
             Else
                 CheckingContents.AddRange(GetContentNames(nodeContent.ContentType, LibraryContents(nodeContent.FileSource)(nodeContent.ContentType)))
             End If
@@ -367,6 +367,7 @@ Partial Public Class LibraryBrowser_UC
                         For Each libSubSubNode As TreeNode In subNode.Nodes
                             If libSubSubNode.Checked AndAlso Not (ConnectedLibraries.ContainsKey(libSubSubNode.Name)) Then
                                 'Add library to Connected Libraries dictionary
+                                costLib = Nothing
                                 For Each costLibChk As CostLibraryInfo In CostLibraries
                                     If costLibChk.Description = libSubSubNode.Name Then
                                         costLib = costLibChk
@@ -480,11 +481,11 @@ Partial Public Class LibraryBrowser_UC
     ''' </summary>
     Private Sub FinalizeDBObject()
         'Finalize the DatabaseObj array
-        ReDim ComponentData.DatabaseObj(ConnectedLibraries.Count)
-        If ConnectedLibraries("AFT INTERNAL LIBRARY") IsNot Nothing Then
+        ReDim ComponentData.DatabaseObj(ConnectedLibraries.Count + 2)
+        If ConnectedLibraries.ContainsKey("AFT INTERNAL LIBRARY") Then
             ComponentData.DatabaseObj(1) = ConnectedLibraries("AFT INTERNAL LIBRARY")
         End If
-        If ConnectedLibraries("LOCAL USER LIBRARY") IsNot Nothing Then
+        If ConnectedLibraries.ContainsKey("LOCAL USER LIBRARY") Then
             ComponentData.DatabaseObj(2) = ConnectedLibraries("LOCAL USER LIBRARY")
         End If
         Dim i As Integer = 3
@@ -494,6 +495,7 @@ Partial Public Class LibraryBrowser_UC
             i = i + 1
         Next
         ' i is one past the last filled slot, so i - 1 is the highest index used.
+        ReDim Preserve ComponentData.DatabaseObj(i - 1)
         ComponentData.NumDatabases = i - 1
     End Sub
 
