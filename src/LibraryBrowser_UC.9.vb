@@ -164,11 +164,13 @@ Partial Public Class LibraryBrowser_UC
 
         Dim FS As IO.StreamWriter
         Try
-            FS = New IO.StreamWriter(File, False) ' append false to overwrite
+            FS = New IO.StreamWriter(New IO.FileStream(File, IO.FileMode.Open, IO.FileAccess.Write)) ' opened without truncating; cleared once the header is found
 
         Catch
             ' Did not get write permissions. Full disk?
-            ' the user won't get any more warning that their overwrite changes aren't being saved.
+            ' Tell the user their changes to this library aren't being saved.
+            ShowMessage("The Library at " & File & " could not be opened for writing." & vbNewLine &
+                        "Changes to this library were not saved.", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
 
         End Try
@@ -191,6 +193,7 @@ Partial Public Class LibraryBrowser_UC
                 FS.Close()
                 Exit Sub
             End If
+            FS.BaseStream.SetLength(0)
             FS.WriteLine(Header)
 
             ' Sections are written in ContentType declaration order. A content list with no
@@ -406,8 +409,8 @@ Partial Public Class LibraryBrowser_UC
         'trying to grow right
         If TVW_LibrariesConnected.Width <= 330 And Delta < 0 Then
             ' The limit is checked before the move is applied. A width of 335 with a delta of -20
-            ' becomes 315, and the next leftward move snaps it back to 330.
-            TVW_LibrariesConnected.Width = 330
+            ' becomes 315, and the next leftward move shifts the splitter back so the tree is 330.
+            SplitterResize(330 - TVW_LibrariesConnected.Width)
             Exit Sub
 
         ElseIf LSB_LibraryInfo.Width <= 240 And Delta > 0 Then
