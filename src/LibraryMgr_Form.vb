@@ -156,6 +156,7 @@ Public Class LibraryMgr_Form
             Case LibrarySection.Costs
                 Dim Costs As New DBCreate_Cost_Form
                 Costs.ShowDialog()
+                Costs.Dispose()
                 AccordionElementClicked(ACC_AvailableLibraries, Nothing)
                 Section = LibrarySection.LibraryBrowser
         End Select
@@ -340,10 +341,10 @@ Public Class LibraryMgr_Form
             End If
 
         Catch ex As Exception
-
+            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         End Try
 
-        ' Runs even if any step above throws, because the exception is caught and discarded.
+        ' Runs even if any step above throws, because the exception is caught and reported.
         Me.Close()
     End Sub
 
