@@ -1,5 +1,8 @@
 Friend Class MDIControls_Form
 
+    Private TopTabIcon As Icon = Nothing
+    Private TopTabImage As Bitmap = Nothing
+
 
     Private Sub tabTop_Resize(sender As Object, e As EventArgs) Handles tabTop.Resize
         resizeme()
@@ -68,8 +71,13 @@ Friend Class MDIControls_Form
                 If img Is Nothing Then
                     'ok
                 Else
-                    Me.Icon = System.Drawing.Icon.FromHandle(img.GetHicon)
+                    Dim newIcon As Icon = IconFromBitmap(img)
+                    Me.Icon = newIcon
+                    If TopTabIcon IsNot Nothing Then TopTabIcon.Dispose()
+                    TopTabIcon = newIcon
                     FORMMDI.DockLayer.DockPanelScenario.Appearance.Image = img
+                    If TopTabImage IsNot Nothing Then TopTabImage.Dispose()
+                    TopTabImage = img
                     FORMMDI.DockLayer.DockPanelScenario.Appearance.Options.UseImage = True
                 End If
             End If
