@@ -67,7 +67,10 @@ Friend Class MDIFormDockLayer_UC
         Dim linGrBrush As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(p1, p2, ControlPaint.Dark(FORMMenus.MDIBackColor), FORMMDI.MDIBackColorLight)
 
         e.Graphics.FillRectangle(linGrBrush, e.ClipRectangle)
-        e.Graphics.FillRectangle(New SolidBrush(FORMMDI.MDIBackColorLight), RightTb)
+        linGrBrush.Dispose()
+        Using RightBrush As New SolidBrush(FORMMDI.MDIBackColorLight)
+            e.Graphics.FillRectangle(RightBrush, RightTb)
+        End Using
 
     End Sub
 
@@ -477,7 +480,7 @@ Friend Class MDIFormDockLayer_UC
             Case PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
                 FORMMDI.SetActiveForm(FormGraphTabber)
             Case PrimaryWindowEnum.SIZING_WINDOW
-                FORMMDI.SetActiveForm(FormGraphTabber)
+                FORMMDI.SetActiveForm(FORMSizingPanel)
         End Select
     End Sub
 
