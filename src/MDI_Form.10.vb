@@ -271,6 +271,7 @@ Partial Friend Class MDI_Form
 		FORMGraphData.Init()
 
 		FORMMDIControls.MdiControlsGraph1.dockpanel3.Controls.Clear()
+		If FORMGraphFormatting IsNot Nothing Then FORMGraphFormatting.Dispose()
 		FORMGraphFormatting = New GraphFormat_Form
 		FORMGraphFormatting.TopLevel = False
 		FORMGraphFormatting.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
