@@ -720,6 +720,7 @@ Partial Friend Class MDI_Form
 			FullPathName = BuildFilePath(HelpFileName, 1)
 		End If
 		If FileExists(FullPathName) Then
+			LaunchApp(FullPathName)
 			Exit Sub
 		End If
 
