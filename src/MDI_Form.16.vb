@@ -412,6 +412,7 @@ Partial Friend Class MDI_Form
     Friend Sub MNU_DatabaseEnergyCreate()
         Dim ECObj As DBCreate_EnergyCost_Form = New DBCreate_EnergyCost_Form
         ECObj.ShowDialog(Me)
+        ECObj.Dispose()
     End Sub
     Friend Sub MNU_ViewCostAppManager()
         Dim temp As DialogResult
@@ -428,6 +429,7 @@ Partial Friend Class MDI_Form
         Me.Cursor = Cursors.WaitCursor
         MyForm.ShowDialog()
         Me.Cursor = Cursors.Default
+        MyForm.Dispose()
     End Sub
 
     Friend Sub MNU_AnalysisTime()
