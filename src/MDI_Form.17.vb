@@ -39,6 +39,7 @@ Partial Friend Class MDI_Form
 					FORMMenus.tb_Analysis_PFA_Use.Checked = True 'if CLS / CLA has been run, keep
 				Else
 					pfaAccess = pfaAccessEnum.pfaAccessIgnore 'Must Ignore
+					FORMMenus.tb_Analysis_PFA_Ignore.Checked = True
 				End If
 			End If
 		End If
@@ -86,7 +87,7 @@ Partial Friend Class MDI_Form
 		Dim Base As Boolean = True
 		'do this before opening the window so other windows can have access to this information.
 	
-			If PipeObj.Length > 1 Then
+			If PipeObj IsNot Nothing AndAlso PipeObj.Length > 1 Then
 				If PipeObj(1) Is Nothing Then ProceedWithImport = True
 			Else
 				ProceedWithImport = True
@@ -94,7 +95,7 @@ Partial Friend Class MDI_Form
 			If JctObj Is Nothing Then
 				ImportToBox = True
 			Else
-				If JctObj(1) Is Nothing Then ImportToBox = True
+				If JctObj.Length < 2 OrElse JctObj(1) Is Nothing Then ImportToBox = True
 			End If
 			If ScenarioMgr.CurrentNumber > 1 Then
 				Base = False
@@ -269,7 +270,7 @@ Partial Friend Class MDI_Form
 
 					' Each pass adds 10000 grid lines and rebuilds the grid points, repeating
 					' until every pipe point falls inside the grid. Any exception here or in the
-					' ISO snap is ignored, and the mode is still switched to isometric below.
+					' ISO snap is reported, and the mode is then not switched to isometric.
 					While IsometricSnap_AnyPointsOutOfBounds()
 						DirectCast(FORMWorkspace.DiagramWS.Grid, AFTViewGrid).NumISOGridLines += 10000
 						DirectCast(FORMWorkspace.DiagramWS.Grid, AFTViewGrid).InitializeIsoGridPoints()
@@ -278,17 +279,17 @@ Partial Friend Class MDI_Form
 					movingFromISOtoOrthoLine = True
 					movingFromISOtoOrthoISO = False
 					SnapAllPipeAndJunctionsToISOFrom2D(movingFromISOtoOrthoLine, movingFromISOtoOrthoISO)
+
+					WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Isometric
+
+					SetSnapToState(BoolStateeNUM.BoolTOG)
+
+					movingFromISOtoOrthoISO = True
+					movingFromISOtoOrthoLine = True
+					SetIsometricState(movingFromISOtoOrthoISO, movingFromISOtoOrthoLine)
 				Catch ex As Exception
-
+					ShowMessage(ex.Message, , MessageBoxIcon.Exclamation, Me)
 				End Try
-
-				WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Isometric
-
-				SetSnapToState(BoolStateeNUM.BoolTOG)
-
-				movingFromISOtoOrthoISO = True
-				movingFromISOtoOrthoLine = True
-				SetIsometricState(movingFromISOtoOrthoISO, movingFromISOtoOrthoLine)
 			End If
 
 			FORMWorkspace.DiagramWS.Selection.Clear()
@@ -304,7 +305,7 @@ Partial Friend Class MDI_Form
 	End Sub
 	''' <summary>
 	''' True when any pipe point, once snapped to the square grid and turned into a cell index, lies
-	''' past the last entry of SideA_Points. Expects a pipe at every index from 1 to MaxPipeIndex.
+	''' past the last entry of SideA_Points. Empty pipe slots from 1 to MaxPipeIndex are skipped.
 	''' Example: cell width 10, Y = 250 gives 25; with ISOStartLine 5 that is 20; with 20
 	''' SideA_Points the highest index is 19, so this returns True.
 	''' </summary>
@@ -315,6 +316,7 @@ Partial Friend Class MDI_Form
 
 		Dim tempPipe As Pipe_Cls
 		For Pipe As Integer = 1 To MaxPipeIndex
+			If PipeObj(Pipe) Is Nothing Then Continue For
 			tempPipe = PipeObj(Pipe)
 			For Pt As Integer = 0 To tempPipe.GoPipe.RealLink.PointsCount - 1
 				loc = tempPipe.GoPipe.RealLink.GetPoint(Pt)
@@ -600,6 +602,7 @@ Partial Friend Class MDI_Form
 		DirectCast(FORMWorkspace.BTN_AlertText.Links.Item(0), BarItemLink).BeginGroup = displayAlert
 		DirectCast(FORMInput.BTN_AlertText.Links.Item(0), BarItemLink).BeginGroup = displayAlert
 		DirectCast(FORMOutput.BTN_AlertText.Links.Item(0), BarItemLink).BeginGroup = displayAlert
+		DirectCast(FormGraphTabber.BTN_AlertText.Links.Item(0), BarItemLink).BeginGroup = displayAlert
 		FORMWorkspace.BTN_AlertText.ItemAppearance.Normal.BackColor = BackgroundColor
 		FORMInput.BTN_AlertText.ItemAppearance.Normal.BackColor = BackgroundColor
 		FORMOutput.BTN_AlertText.ItemAppearance.Normal.BackColor = BackgroundColor
@@ -613,9 +616,9 @@ Partial Friend Class MDI_Form
 
 	Friend Sub BTN_AlertText_Click(ByVal sender As Object, ByVal e As EventArgs)
 
-		' Only the exact caption "Design Alerts Exist" opens the Design Alerts tab. All other
-		' captions, including combined ones, open Warnings.
-		If FORMOutput.BTN_AlertText.Caption = "Design Alerts Exist" Then
+		' Only the exact caption "Design Alerts Exist", in the current language, opens the Design
+		' Alerts tab. All other captions, including combined ones, open Warnings.
+		If FORMOutput.BTN_AlertText.Caption = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Design Alerts Exist") Then
 			FORMOutput.TAB_GeneralOutput.SelectedTab = FORMOutput.TAB_GeneralOutput.TabPageFromKey("Design Alerts")
 		Else
 			FORMOutput.TAB_GeneralOutput.SelectedTab = FORMOutput.TAB_GeneralOutput.TabPageFromKey("Warnings")
