@@ -469,6 +469,7 @@ Partial Friend Class MDI_Form
             SaveMDIShowTitles = MDIShowTitles
             SaveWorkspaceToolBarStyle = WorkspaceToolBarStyle
             SaveGridStyle = GridStyle
+            SaveScenarioPanelDock = ScenarioPanelDock
             SaveOutputHeaderColor = ComponentData.OutputData.HeaderColor
             SaveOutputFixedColor = ComponentData.OutputData.FixedColColor
             SaveMDHeaderColor = ComponentData.MDPref.HeaderColor
