@@ -276,33 +276,38 @@ Partial Friend Class MDI_Form
         TB_EDIT_GLOBALJCTPUMP.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "Com&pressors/Fans") & "..."
         tb_Analysis_Cost_PumpEnergy.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "Com&pressor/Fan Energy Only")
         TB_EDIT_GLOBALJCTRESERVOIR.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "&Tanks") & "..."
-        ' The key is whatever caption is current. On a later call, that is the text set by the
-        ' previous call.
-        tb_Analysis_AnalysisSetup.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, tb_Analysis_AnalysisSetup.Text)
+        ' The key is the caption first seen, kept while the caption still shows the last
+        ' translation made from it.
+        Dim setupKey As String = MenuLangKey(tb_Analysis_AnalysisSetup, tb_Analysis_AnalysisSetup.Text)
+        tb_Analysis_AnalysisSetup.Text = RememberMenuCaption(tb_Analysis_AnalysisSetup, setupKey, LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, setupKey))
 
-        ' Each link's current caption is its own lookup key, so a second pass looks up text that
-        ' was already translated.
+        ' Each link's first seen caption is its lookup key, kept while the caption still shows
+        ' the last translation made from it.
         For Each barItem As BarItemLink In ts_Analysis.ItemLinks
-            barItem.Caption = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, barItem.Caption) 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
+            Dim linkKey As String = MenuLangKey(barItem, barItem.Caption)
+            barItem.Caption = RememberMenuCaption(barItem, linkKey, LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, linkKey)) 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
         Next
         ' "&" is removed before the lookup, so the key carries no mnemonic marker.
-        ts_Database.Caption = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, ts_Database.Caption.Replace("&", ""))
+        Dim dbKey As String = MenuLangKey(ts_Database, ts_Database.Caption)
+        ts_Database.Caption = RememberMenuCaption(ts_Database, dbKey, LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, dbKey.Replace("&", "")))
         For Each barItem As BarItemLink In ts_Database.ItemLinks
+            Dim linkKey As String = MenuLangKey(barItem, barItem.Caption)
             ' The fittings entry is looked up under a fixed key instead of its current caption.
             ' The "&&" makes the caption show a single ampersand.
-            If barItem.Caption.StartsWith("Edit Fittings") Then
-                barItem.Caption = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "Edit Fittings && Losses...") 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
+            If linkKey.StartsWith("Edit Fittings") Then
+                barItem.Caption = RememberMenuCaption(barItem, linkKey, LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "Edit Fittings && Losses...")) 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
             Else
-                barItem.Caption = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, barItem.Caption.Replace("&", "")) 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
+                barItem.Caption = RememberMenuCaption(barItem, linkKey, LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, linkKey.Replace("&", ""))) 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
             End If
         Next
 
         For Each barItem As BarItemLink In tb_Configure.ItemLinks
+            Dim linkKey As String = MenuLangKey(barItem, barItem.Caption)
             ' The diagnostics entry gets a fixed key, with "..." added after translation.
-            If barItem.Caption.StartsWith("Model Diag") Then
-                barItem.Caption = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "Model Diagnostics") & "..." 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
+            If linkKey.StartsWith("Model Diag") Then
+                barItem.Caption = RememberMenuCaption(barItem, linkKey, LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "Model Diagnostics") & "...") 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
             Else
-                barItem.Caption = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, barItem.Caption.Replace("&", "")) 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
+                barItem.Caption = RememberMenuCaption(barItem, linkKey, LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, linkKey.Replace("&", ""))) 'Translation file contains file number which pulls the first non blank string from the list. Changing from langstring to langstringtoignore in this case returns empty string if there is no translation
             End If
         Next
 
@@ -319,6 +324,19 @@ Partial Friend Class MDI_Form
         Next
         'Other items cannot currently change captions/tooltips e.g. AutoSize, Annotation, after a startup so can just be translated once on startup
     End Sub
+
+    Private ReadOnly menuCaptionKeys As New Dictionary(Of Object, String())
+
+    Private Function MenuLangKey(owner As Object, current As String) As String
+        Dim entry As String() = Nothing
+        If menuCaptionKeys.TryGetValue(owner, entry) AndAlso entry(1) = current Then Return entry(0)
+        Return current
+    End Function
+
+    Private Function RememberMenuCaption(owner As Object, key As String, caption As String) As String
+        menuCaptionKeys(owner) = New String() {key, caption}
+        Return caption
+    End Function
 #End Region
 
 End Class
