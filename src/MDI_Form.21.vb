@@ -226,7 +226,7 @@ Partial Friend Class MDI_Form
                         zooming = True
                     End If
                     If newvalue < 0 Then
-                        vw.DocScale = 0.1
+                        vw.DocScale = 0.01
                         zooming = True
                     End If
                     newvalue = newvalue - 1
