@@ -401,11 +401,13 @@ Partial Friend Class MDI_Form
     Private Sub MNU_Developer_DiagnosticWindow_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles MNU_Developer_DiagnosticWindow.ItemClick
         Dim MDF As New ModelDiagnostics_Form
         MDF.ShowDialog(Me)
+        MDF.Dispose()
 
     End Sub
     Private Sub MNU_Tools_ModelDiagnostics_Click()
         Dim MDF As New ModelDiagnostics_Form
         MDF.ShowDialog(Me)
+        MDF.Dispose()
     End Sub
     Private Sub MNU_Tools_DetailedTeeCheck_Click()
         Dim DTC As New DetailedTeeCheck_Form
