@@ -37,7 +37,7 @@ Partial Class MDI_Form
     Private Sub ChangePassword()
         Dim DSR As DialogResult = DialogResult.OK
 
-        Dim REQ As New Password_Form
+        Using REQ As New Password_Form
 
         REQ.Format_ChangePassword()
         DSR = REQ.ShowDialog
@@ -60,11 +60,12 @@ Partial Class MDI_Form
             ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
             MsgBox("Password Changed")
         End If
+        End Using
     End Sub
     Private Sub RemovePassword()
         Dim DSR As DialogResult = DialogResult.OK
 
-        Dim REQ As New Password_Form
+        Using REQ As New Password_Form
 
         REQ.Format_RemovePassword()
         DSR = REQ.ShowDialog
@@ -83,11 +84,12 @@ Partial Class MDI_Form
             ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
             MsgBox("Password Removed")
         End If
+        End Using
     End Sub
     Private Sub ChangePasswordSettings()
         Dim DSR As DialogResult = DialogResult.OK
 
-        Dim REQ As New Password_Form
+        Using REQ As New Password_Form
 
         REQ.Format_ChangePasswordSettings()
         ' The checkbox starts from the current setting, so OK without changes keeps it as it was.
@@ -109,6 +111,7 @@ Partial Class MDI_Form
             ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
             MsgBox("Password Settings Applied")
         End If
+        End Using
     End Sub
 
     Private Sub TGL_SimpleLayersView_CheckedChanged(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles TGL_SimpleLayersView.CheckedChanged
