@@ -54,6 +54,7 @@ Partial Friend Class MDI_Form
 
                     FORMMenus.tb_Analysis_Transient.Checked = True
                     FORMMenus.tb_Analysis_Steady.Checked = False
+                    FORMMenus.tb_Analysis_MOCSteady.Checked = False
                     FORMMenus.tb_Analysis_TransientControl.Enabled = True
 
                     ' Fluid completeness is recomputed in every branch, so each switch of analysis
@@ -74,6 +75,7 @@ Partial Friend Class MDI_Form
 
                     FORMMenus.tb_Analysis_Transient.Checked = False
                     FORMMenus.tb_Analysis_Steady.Checked = True
+                    FORMMenus.tb_Analysis_MOCSteady.Checked = False
 
                 ' This case checks the MOC steady item and clears both the transient and steady
                 ' items.
