@@ -210,7 +210,7 @@ Partial Friend Class MDI_Form
             Else
                 FORMMDIControls.rbCheckList.ImageOptions.Image = My.Resources.aft16_Sign_Red
                 If SolutionUtilitiesData.ParametricStudyManager.RunParametric = True Then
-                    Me.tb_Common_Run.Image = My.Resources.FastForwardRun
+                    Me.tb_Common_Run.Image = My.Resources.FastForwardRunUndefined
                     FORMMenus.tb_Common_Run.Image = My.Resources.FastForwardRunUndefined
                 Else
                     FORMMenus.tb_Common_Run.Image = My.Resources.Run16Undefined
@@ -472,6 +472,7 @@ Partial Friend Class MDI_Form
         Dim TransForm As AnalysisSetup_Form = New AnalysisSetup_Form(AnalysisSetup.Section.SimulationDuration, False)
 
         TransForm.ShowDialog()
+        TransForm.Dispose()
 
     End Sub
 
@@ -489,6 +490,7 @@ Partial Friend Class MDI_Form
         Dim FORMGraphFormat As GraphFormat_Form = New GraphFormat_Form()
 
         FORMGraphFormat.ShowDialog()
+        FORMGraphFormat.Dispose()
 
     End Sub
 
@@ -562,7 +564,7 @@ Partial Friend Class MDI_Form
         DistributorLink = Get_DistributorText()
         If DistributorLink.Length > 0 Then
             DistributorRtn = True
-            If DistributorLink.Substring(0, 7) = "http://" Or DistributorLink.Substring(0, 8) = "https://" Then
+            If (DistributorLink.Length >= 7 AndAlso DistributorLink.Substring(0, 7) = "http://") OrElse (DistributorLink.Length >= 8 AndAlso DistributorLink.Substring(0, 8) = "https://") Then
                 Website = GetStringBeforeDelimiter(DistributorLink, 0)
             End If
         End If
