@@ -736,10 +736,13 @@ errHandler:
                             My.Computer.Clipboard.SetImage(bmpAnimate)
                             gr = gr.FromImage(bmpAnimate)
                             If FORMGraph.TimeLabelShow Then
-                                gr.DrawString(FORMGraph.lblAnimation.Text, New Font(FORMGraph.lblAnimation.Font, FORMGraph.lblAnimation.Font.Style),
-                                                New SolidBrush(Color.Black), New Point(FORMGraph.lblAnimation.Location))
+                                Using fntLabel As New Font(FORMGraph.lblAnimation.Font, FORMGraph.lblAnimation.Font.Style), brLabel As New SolidBrush(Color.Black)
+                                    gr.DrawString(FORMGraph.lblAnimation.Text, fntLabel,
+                                                brLabel, New Point(FORMGraph.lblAnimation.Location))
+                                End Using
 
                             End If
+                            gr.Dispose()
 
                             Clipboard.SetDataObject(New DataObject(bmpAnimate), True)
 
@@ -793,6 +796,7 @@ errHandler:
                 ' CopyFromScreen reads screen pixels, so anything covering the graph window at
                 ' this moment ends up in the image.
                 grGraphImageArea.CopyFromScreen(startPoint.X, startPoint.Y, 0, 0, rcGraphRect.Size, CopyPixelOperation.SourceCopy)
+                grGraphImageArea.Dispose()
                 Application.DoEvents()
                 ' Turned off right after the capture so the panel repaints at its normal size.
                 FORMGraph.PrintPReview = False
