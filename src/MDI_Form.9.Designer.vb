@@ -113,12 +113,12 @@ Partial Class MDI_Form
         '
         'tb_Help_UserGuides_Standard_SI
         '
-        tb_Help_UserGuides_Standard_SI.Caption = "New Command"
+        tb_Help_UserGuides_Standard_SI.Caption = "&SI Units..."
         tb_Help_UserGuides_Standard_SI.Delimiter = False
         tb_Help_UserGuides_Standard_SI.Id = 187
         tb_Help_UserGuides_Standard_SI.Image = Nothing
         tb_Help_UserGuides_Standard_SI.Name = "tb_Help_UserGuides_Standard_SI"
-        tb_Help_UserGuides_Standard_SI.Text = "New Command"
+        tb_Help_UserGuides_Standard_SI.Text = "&SI Units..."
         tb_Help_UserGuides_Standard_SI.UserData = Nothing
         '
         'tb_Help_UserGuides_Modules
