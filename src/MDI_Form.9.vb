@@ -62,6 +62,7 @@ Partial Friend Class MDI_Form
                 .ArrangeForm(False)
                 .HelpID = 68
                 Response = .ShowDialog()
+                If Response <> DialogResult.OK Then Exit Sub
                 ' OptChosen is zero-based here: 0 = both, 1 = GSC data only, 2 = results only. For
                 ' 0 and 1 the user can back out before any data moves.
                 If (.OptChosen = 0 Or .OptChosen = 1) Then
@@ -71,7 +72,6 @@ Partial Friend Class MDI_Form
                         Exit Sub
                     End If
                 End If
-                If Response <> DialogResult.OK Then Exit Sub
                 ' GSC variable data goes across before the results are saved as initial guesses.
                 If (.OptChosen = 0 Or .OptChosen = 1) Then
                     GSCManager.TransferSolverValuesToUser(False)
