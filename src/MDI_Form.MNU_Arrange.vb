@@ -29,6 +29,7 @@ Partial Friend Class MDI_Form
             .HelpID = 52
             Dim Result As System.Windows.Forms.DialogResult = .ShowDialog()
             If Result <> Windows.Forms.DialogResult.OK Then
+                RearrangingPipesAndJcts = False
                 Exit Sub
             End If
             Dim PipeList As New List(Of Integer)
@@ -195,6 +196,7 @@ Partial Friend Class MDI_Form
 		SuppressToolbarComboEvent = True
 		If Err.Number > 0 Then
 			Msg = "Could not reset. Default toolbar file '" & ToolbarFileName & "' was not found."
+			ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 		Else
             For AFTTBIdx As Integer = 1 To NumRENVEVIAToolbars - 4 'Skip the renumber, Pressure sensor, tank temperature and Renumber ToolBar
             Next
@@ -373,7 +375,7 @@ Partial Friend Class MDI_Form
             'Remove renumber numbers
             If RemovePipeNumberParam Then
                 DisplayTextSpecByLayer(1).PipeParameterCombinations.Remove(New ParameterCombination(ComponentData.OutputParamGroupEnum.paramGroupPipeSpecial, 2, "None"))
-                RemovePipeNumberParam = True
+                RemovePipeNumberParam = False
             End If
             ' Removed only if the wizard added it on entry, so a label the user already had stays
             ' in place.
