@@ -107,17 +107,17 @@ Partial Friend Class MessageMgr
             For Each event1 As String In JctList(jct)
                 tree.AppendNode({event1}, JctEventsNode)
                 EventCount += 1
-                ' Checked after appending, so EVENT_LIMIT + 1 events are shown. With a limit of
-                ' 1000 that is 1001 events, and the note reports TotalNumEvents - 1001. The note
+                ' Checked after appending, so at most EVENT_LIMIT events are shown. With a limit of
+                ' 1000 the note reports TotalNumEvents - 1000. The note
                 ' goes at root level, not under the junction.
-                If LimitNumberOfEventsLoaded And EventCount > EVENT_LIMIT Then
+                If LimitNumberOfEventsLoaded And EventCount >= EVENT_LIMIT Then
                     tree.AppendNode({"and " & TotalNumEvents - EventCount & " more unshown events."}, NewNode)
                     Exit For
                 End If
             Next
 
             ' Repeats the test so the junction loop is left as well.
-            If LimitNumberOfEventsLoaded And EventCount > EVENT_LIMIT Then
+            If LimitNumberOfEventsLoaded And EventCount >= EVENT_LIMIT Then
                 Exit For
             End If
         Next
@@ -362,11 +362,11 @@ Partial Friend Class MessageMgr
                 'Remove the junction tag from the message since we have it. We need to keep any other colons since it may be part of
                 'the valve name (ie. control valve FCV200:1).
                 For j As Integer = 0 To FullMsgSplit.Length - 2
-                    ' Only the first segment carries the junction prefix. It is cut after the last
+                    ' Only the first segment carries the junction prefix. It is cut after the first
                     ' ")", or else after the last occurrence of the tag digits.
                     If j = 0 Then
                         If FullMsgSplit(j).Contains(")") Then
-                            FullMsgSplit(j) = FullMsgSplit(j).Substring(FullMsgSplit(j).LastIndexOf(")") + 1).Trim
+                            FullMsgSplit(j) = FullMsgSplit(j).Substring(FullMsgSplit(j).IndexOf(")") + 1).Trim
                         Else
                             FullMsgSplit(j) = FullMsgSplit(j).Substring(FullMsgSplit(j).LastIndexOf(CStr(Tag)) + Tag.ToString.Length).Trim
                         End If
@@ -545,6 +545,7 @@ Partial Friend Class MessageMgr
                 End If
             End If
         Next wl
+        fs.Close()
     End Sub
     ''' <summary>
     ''' Dump all the message into a text file format ready to save as a CSV and read the archive string data into a spreadsheet.
