@@ -184,7 +184,6 @@ Partial Friend Class MessageMgr
                         ElseIf Math.Abs(msg.objID(0)) = Math.Abs(messages(msgwarningLevel)(msgType)(x).objID(0)) Then
                             If msg.objID(0) < messages(msgwarningLevel)(msgType)(x).objID(0) Then
                                 'put it in before
-                            Else
                                 x -= 1
                             End If
 
