@@ -134,7 +134,7 @@ Partial Class ModelDataControl_Form
 				ScenarioColor = GetGridCellColor(GRD_ScenarioColors, i, 1)
 				'SetGridCellColor using GRD.BackColor below 
 				'clears background fill that might already has been placed in cell
-				SetGridCellColor(GRD_DataChangeFormat, ScenarioColor, 3, 0, 3, 1)
+				SetGridCellColor(GRD_DataChangeFormat, ScenarioColor, 3, 0, 3, 2)
 				If i > 1 Then
 					i = i - 1
 					ScenarioColor = GetGridCellColor(GRD_ScenarioColors, i, 1)
@@ -314,7 +314,7 @@ Partial Class ModelDataControl_Form
 
 			With GRD_ScenarioColors
 				.Col = 1
-				If NewColor <> System.Drawing.Color.White Then .CellBackColor = NewColor
+				.CellBackColor = NewColor
 				.RowData(.Row) = NewColor
 			End With
 
@@ -390,7 +390,7 @@ Partial Class ModelDataControl_Form
 		Dim WhichType As Integer
 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-		Dim SelectSpecialFormObj As New SelectSpecial_Form(False)
+		Using SelectSpecialFormObj As New SelectSpecial_Form(False)
 		With SelectSpecialFormObj
 			.AllowOnlyObjType = SelectObjType.SelectHydraulicJctObjType
 			For WhichType = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
@@ -424,6 +424,7 @@ Partial Class ModelDataControl_Form
 			LST_ShowJcts.Visible = True
 
 		End With
+		End Using
 
 		LBL_JctCount.Text = BuildSelectedItemCountDescription(LST_ShowJcts, MaxJctIndex, "Selected:")
 	End Sub
