@@ -56,6 +56,7 @@ Partial Friend Class ModelDataControl_Form
             ' On cancel, this list is left exactly as it was.
             If FormWasCancelled(SpecialForm) Then
 
+                Call SpecialForm.Dispose()
                 Exit Sub
 
             End If
@@ -84,6 +85,7 @@ Partial Friend Class ModelDataControl_Form
             Me.LST_ShowPipes.Visible = True
             
         End With
+        Call SpecialForm.Dispose()
 
         ' The count is rebuilt on both paths through the dialog, except cancel, which leaves the
         ' list unchanged.
@@ -308,7 +310,7 @@ Partial Friend Class ModelDataControl_Form
         Call LoadJctTypes(Me.CMB_JunctionTypes, False, False, False)
         With CMB_JunctionTypes
             If .RENVEVIAList.Count > 0 Then
-                .SelectedItem = 0
+                .SelectedIndex = 0
                 Call CMB_JunctionTypes_SelectedIndexChanged(CMB_JunctionTypes, New System.EventArgs())
             Else
                 ' With no junction types, the input list is bound empty and disabled.
