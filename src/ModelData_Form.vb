@@ -92,8 +92,8 @@ Partial Class ModelData_Form
             ' Row 0 is the header row and -1 means no row under the mouse. Neither opens the menu.
             If g.MouseRow > 0 Then
                 Dim c As Integer = g.Col
-                Dim x As Single = e.X + g.Left
-                Dim y As Single = e.Y + g.Top
+                Dim x As Single = e.X
+                Dim y As Single = e.Y
                 g.Col = g.MouseCol
                 g.Row = g.MouseRow
                 mRightClick.Show(g, x, y)
@@ -172,7 +172,8 @@ Partial Class ModelData_Form
 
         Dim sbm As New System.Drawing.Bitmap(FORMMenus.tb_Window_ModelData.Image)
         AddToolBar(StandaloneBarDockControl1, FORMMenus.tsb_Input)
-        Icon = System.Drawing.Icon.FromHandle(sbm.GetHicon)
+        Icon = IconFromBitmap(sbm)
+        sbm.Dispose()
         ' Sets the zoom to 100% before fonts are applied. The track bar allows 70 to 300.
         tb_ZoomGlobalTrack.EditValue = 100
         Me.SuspendLayout()
