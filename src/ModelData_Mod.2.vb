@@ -188,7 +188,7 @@ Partial Module ModelData_Mod
         End With
         '
         'Pipe Elevations table header
-        If ((NumRowsInGrid) = 0 And (PipeElevTabAlreadyOnTabStrip)) Then
+        If (NumRowsInGrid) = 0 Then
             RemoveTabFromTabStrip(FORMInput.TAB_MDPipes, "Pipe_Elevations")
             FORMInput.GRD_PipeElevation.Visible = False
             Exit Sub
@@ -236,7 +236,7 @@ Partial Module ModelData_Mod
         'ScenarioDiffLevel = 1       'child scenario... show it all colors are the same
         'ScenarioDiffLevel = > 1      'grand child & lower levels.... show different colors for each level
         '
-        If (ScenarioDiffLevel > 0) And (MDPref.NumScenarioColors = 1) Then
+        If (ScenarioDiffLevel > 1) And (MDPref.NumScenarioColors = 1) Then
             'If we are trying to show "grandchild" data on the same sheet as the parent & child data
             '   and there is only 1 color defined, then do not use any color...
             '   so that the "parent or child" color does not confuse the user
@@ -373,6 +373,7 @@ Partial Module ModelData_Mod
                         CopyDataToClipBoard.Append(.Items.Item(RowIDX).ToString & vbCrLf)
                     End If
                 Next RowIDX
+                Cursor.Current = Cursors.Default
             End With
         End If
         '
