@@ -368,7 +368,7 @@ Partial Module ModelData_Mod
                         .LST_SonicChoking.Visible = True
 
                     Case "PFA"
-                        .LST_PFA.Visible = False
+                        .LST_PFA.Visible = True
 
                     Case "Compressor_Fan_Summary"
                         .GRDLST_Summary(1).Visible = True
