@@ -78,6 +78,7 @@ Partial Module ModelData_Mod
 			End With
 
 			FORMInput.LST_GeneralGSC.Dock = DockStyle.Fill
+			FORMInput.LST_GeneralGSC.Visible = True
             TB.TabPages.Add(TP)
 			TB = Nothing
 
