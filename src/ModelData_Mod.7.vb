@@ -213,10 +213,6 @@ Partial Module ModelData_Mod
         J = 0
         Do Until IDString(I) = "zzzzzzzzzzz"
             J = J + 1
-            If I >= MaxPipeIndex Then
-                I = MaxPipeIndex + 1
-                Exit Do
-            End If
             ' Index1 was sorted along with IDString, so Index1(J) names a pipe that carries the
             ' J-th distinct diameter label.
             A = Index1(J)
@@ -224,6 +220,10 @@ Partial Module ModelData_Mod
             ' The diameter is converted from feet to inches so the labels can be ranked by size. A
             ' text sort would put "10 in" before "2 in".
             IDList(I) = PipeObj(A).IDFeet(diaChangeEnum.diaInput) * 12
+            If I >= MaxPipeIndex Then
+                I = MaxPipeIndex + 1
+                Exit Do
+            End If
             I = I + 1
         Loop
         IndxID = I - 1
