@@ -392,6 +392,9 @@ Partial Module ModelData_Mod
         If FORMInput.LST_JctRawData.Items.Count = 0 Then
             FORMInput.LST_JctRawData.Items.Add("No curve data")
         End If
+        If MDPref.ShowJctRawData > 0 Then
+            FORMInput.LST_JctRawData.Visible = True
+        End If
     End Sub
 
     Private Sub FillorHidePipeDesignAlerts()
