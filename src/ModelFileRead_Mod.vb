@@ -41,9 +41,12 @@ Module ModelFileRead_Mod
             Exit Sub
         End If
         TextLine = TextLine.Substring(nEqual + 1).Trim
-        ' CInt throws on non-numeric text and rounds .5 to even. Nothing catches that here, and
-        ' ErrFlag is still 0 when it throws.
-        NumberOfItemsLong = CInt(TextLine)
+        ' CInt rounds .5 to even. Non-numeric text is caught here and reported as ErrFlag 1.
+        Try
+            NumberOfItemsLong = CInt(TextLine)
+        Catch ex As Exception
+            ErrFlag = 1
+        End Try
     End Sub
     '--------------------------------------------------------------------------
     Private Sub EraseInputDataArrays()
@@ -134,7 +137,7 @@ Module ModelFileRead_Mod
         LineOut = InputString(FileNum, BytesToRead)
         'If we read in double quotes as the first and last character of the string we will discard them.
         'This could be only if the data is tightly packed such that there are no units or no comman separators
-        If AFTtoAsc(LineOut.Substring(0, 1)) = 34 And AFTtoAsc(LineOut.Substring(LineOut.Length - 1)) = 34 Then
+        If LineOut.Length > 0 AndAlso AFTtoAsc(LineOut.Substring(0, 1)) = 34 AndAlso AFTtoAsc(LineOut.Substring(LineOut.Length - 1)) = 34 Then
             'if a double-quote marks we delete them.
             BytesToRead = LineOut.Length
             ' Example: the 5 bytes "abc" with quotes become abc, while a stored pair of quotes
@@ -256,7 +259,7 @@ ErrHandler:
             End If
         Next
         If NumVals < 0 Then 'make sure we drop out with the correct number of values in the array
-            NumVals = EndVal
+            NumVals = EndVal - Strt + 1
         End If
         ErrLocation = ""
     End Sub
@@ -401,7 +404,7 @@ ErrHandler:
             ArrName(i) = CType(WholeString, Long)
         Next
         If NumVals < 0 Then 'make sure we drop out with the correct number of values in the array
-            NumVals = EndVal
+            NumVals = EndVal - Strt + 1
         End If
         ErrLocation = ""
     End Sub
@@ -447,7 +450,7 @@ ErrHandler:
             ArrName(i) = CSingle(WholeString, True, False)
         Next
         If NumVals < 0 Then 'make sure we drop out with the correct number of values in the array
-            NumVals = EndVal
+            NumVals = EndVal - Strt + 1
         End If
         ErrLocation = ""
     End Sub
@@ -489,7 +492,7 @@ ErrHandler:
             ArrName(i) = WholeString
         Next
         If NumVals < 0 Then 'make sure we drop out with the correct number of values in the array
-            NumVals = EndVal
+            NumVals = EndVal - Strt + 1
         End If
         ErrLocation = ""
     End Sub
@@ -871,6 +874,7 @@ ErrHandler:
         ' Every failure ends with ErrFlag 1, including an encrypted read at end of file that
         ' returns Nothing. A line that does not match is still consumed.
         Try
+            ErrFlag = 0
             If IsEncryptFile Then
                 TextLine = GetEncryptLine(FileNum, 1, ErrFlag)
             Else
@@ -973,8 +977,9 @@ ErrHandler:
         Dim TextLine As String, TestText As String
         Dim nEqual As Integer
 
+        ErrFlag = 0
         TextLine = NewLineInput(FileNum)
-        nEqual = TextLine.IndexOf("=")
+        nEqual = If(TextLine Is Nothing, -1, TextLine.IndexOf("="))
         If nEqual = -1 Then
             ErrFlag = 1
             Exit Sub
@@ -1127,6 +1132,7 @@ ErrHandler:
         Dim nEqual As Integer
 
         Try
+            ErrFlag = 0
             If IsEncryptFile Then
                 TextLine = NEWGetEncryptLine(FileNum, 1, ErrFlag)
             Else
