@@ -181,7 +181,7 @@ Friend Class MultiScenarioOutput
 
         'used when a column is sorted by the user, to reorder the data
 
-        If Not EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next
 
         'don't go if there are no items to re-order
         If mvarNumItems <= 1 Then Exit Sub
