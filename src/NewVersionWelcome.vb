@@ -143,7 +143,7 @@ Public Class NewVersionWelcome
             ' Contains is a plain substring test on the apps attribute, so one attribute value can
             ' list several product names.
             If feat.apps.Contains(AppName) Then
-                Dim Content = New FeatureContent(feat.Caption.Trim, feat.Title.Trim, feat.Text.Trim, feat.ImageResource1.Trim, feat.ImageResource2.Trim)
+                Dim Content = New FeatureContent(feat.Caption.Trim, feat.Title.Trim, feat.Text.Trim, If(feat.ImageResource1, "").Trim, If(feat.ImageResource2, "").Trim)
                 AddPanel(BackstageViewControl1, Content)
             End If
         Next
