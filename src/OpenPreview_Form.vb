@@ -85,6 +85,7 @@ Friend Class OpenPreview_Form
         Dim startcheck As Integer
         'Get file
         FileDataReader = My.Computer.FileSystem.OpenTextFileReader(SFile)
+        Try
         Dim LineArrayJunctions As New List(Of String)
         Dim LineArrayPipes As New List(Of String)
         Dim JCT As Boolean = False
@@ -132,6 +133,7 @@ Friend Class OpenPreview_Form
                 ' 5. For example, field 5 = 3 puts it at field 13.
                 startcheck = 7
                 If CInt(StringBin(5)) > 0 Then startcheck = startcheck + (CInt(StringBin(5)) * 2)
+                If StringBin.Length <= startcheck Then Continue For
                 NumOfVertexes = CInt(StringBin(startcheck))
                 Dim PointArry As New List(Of PointF)
                 Dim PointAdd As Integer = 0
@@ -152,7 +154,11 @@ Friend Class OpenPreview_Form
             End If
         Next
 
-        FileDataReader.Close()
+        Catch ex As Exception
+            ErrorFlag = 1
+        Finally
+            FileDataReader.Close()
+        End Try
         GlobalDeclarations.FORMMDI.DoZoom("Fit", GlobalDeclarations.FORMWorkspace.DiagramWS)
         GlobalDeclarations.FORMMDI.DoZoom("Fit", GlobalDeclarations.FORMWorkspace.DiagramWS)
 
