@@ -426,7 +426,7 @@ Partial Module Optimization_Mod
                 Sign = 1
 
             Case 211        'maximum group flow rate
-                Call GetJctOutputVars(ConstraintValue, 1, NewUnitNum, ConstraintObjIndex, True, -1, UseOutputFile, 3, True)
+                Call GetJctOutputVars(ConstraintValue, 2, NewUnitNum, ConstraintObjIndex, True, -1, UseOutputFile, 3, True)
                 ReturnValue = ConstraintValue(ConstraintObjIndex)
                 Sign = -1
 
