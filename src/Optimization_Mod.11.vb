@@ -455,7 +455,7 @@ Partial Module Optimization_Mod
     'CheckDV - design variable number
     '
     '************************************************************************************************
-    Private Sub DesignVariableValueDiscreteCheck(ByVal CheckDV As Long, ByVal DVValue As Double, ByVal IsDiscrete As Boolean, ByVal NextHigherDiscreteValue As Double, ByVal NextLowerDiscreteValue As Double)
+    Private Sub DesignVariableValueDiscreteCheck(ByVal CheckDV As Long, ByVal DVValue As Double, ByRef IsDiscrete As Boolean, ByRef NextHigherDiscreteValue As Double, ByRef NextLowerDiscreteValue As Double)
 
         Dim ii As Integer
         Dim PipeNum As Integer
