@@ -665,9 +665,9 @@ Partial Module Optimization_Mod
 
     Friend Function RecurringCostItem(ByRef InString As String) As Boolean
         ' Names are matched with their suffixes, as in "Maintenance (R)". Any result other than
-        ' the four listed is logged, and the function returns False.
+        ' the five listed is logged, and the function returns False.
         Select Case GetObjectiveCostTypeFromName(InString, True)
-            Case optobjCostTypeEnum.optobjCostTypeMaintenance, optobjCostTypeEnum.optobjCostTypeOperation
+            Case optobjCostTypeEnum.optobjCostTypeMaintenance, optobjCostTypeEnum.optobjCostTypeDowntime, optobjCostTypeEnum.optobjCostTypeOperation
                 Return True
             Case optobjCostTypeEnum.optobjCostTypeMaterial, optobjCostTypeEnum.optobjCostTypeInstallation
                 Return False
