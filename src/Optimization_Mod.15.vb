@@ -206,7 +206,7 @@ Partial Module Optimization_Mod
                 RPRM(10) = RPRM(10) / 2
             End If
 
-            If NearLong(GSCData.DOTCtrlData(21).ParamVal, True) <= 0 Then
+            If NearLong(OptimizationData.DOTCtrlData(21).ParamVal, True) <= 0 Then
                 IPRM(2) = -1
             End If
 
@@ -276,8 +276,8 @@ Partial Module Optimization_Mod
             RPRM(12) = RPRM(3)
             RPRM(13) = RPRM(4)
             'Save a set of continuous opt control parms so we can run these directly for GSC
-            Array.Copy(IPRM, IPRMSaveContinuous, 20)
-            Array.Copy(RPRM, RPRMSaveContinuous, 20)
+            Array.Copy(IPRM, IPRMSaveContinuous, 21)
+            Array.Copy(RPRM, RPRMSaveContinuous, 21)
 
         ElseIf OptimizationUse = OptimizationUseEnum.OptimizationUseGSC Then
 
@@ -414,8 +414,8 @@ Partial Module Optimization_Mod
             'Set the orig DM and OBJ values
             RPRM(12) = RPRM(3)
             RPRM(13) = RPRM(4)
-            Array.Copy(IPRM, IPRMSaveContinuous, 20)
-            Array.Copy(RPRM, RPRMSaveContinuous, 20)
+            Array.Copy(IPRM, IPRMSaveContinuous, 21)
+            Array.Copy(RPRM, RPRMSaveContinuous, 21)
 
             ' Method 0 starts from DOTCtrlData(17) of the optimization data, not the goal seek
             ' data. Method 1 starts from GSCBeta as it already stands, since this routine does not
