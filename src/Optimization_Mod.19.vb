@@ -432,9 +432,11 @@ Partial Module Optimization_Mod
                     If .Cancelled Then
                         ' Cancelling returns at once. Costs already attached to junctions stay in
                         ' place.
+                        GenInfoForm.Dispose()
                         Return -31
                     End If
                 End With
+                GenInfoForm.Dispose()
             Else
                 With GenInfoForm
                     ' Three blank lines separate these entries from text already in the list.
