@@ -420,7 +420,7 @@ Partial Module Optimization_Mod
                     CPSO(Info, iTemp, tal, X_User(0), IPRM2, NumDesignVariables, NumConstraints,
                        DesignVariableLowerBound_Base0(0), DesignVariableUpperBound_Base0(0), X_Ref(0), NumDesignVariables,
                        DiscreteSetArray(0), IPRM_GA(0), RPRM_GA(0), X_Generated(0), X_Objectives(0), ConstraintValue_Base0(0))
-                    System.Diagnostics.Debugger.Break()
+                    If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
                 Catch ex As Exception
                     ShowMessage(ex, Nothing, "")
                 End Try
@@ -651,7 +651,7 @@ Partial Module Optimization_Mod
                        DesignVariableLowerBound_Base0(0), DesignVariableUpperBound_Base0(0), X_Ref(0), NumDesignVariables,
                        DiscreteSetArray(0), IPRM_GA(0), RPRM_GA(0), X_Generated(0), X_Objectives(0), ConstraintValue_Base0(0),
                        valnParetoArray(0), valdParetoDvars(0), valdParetoWorstCons(0), valdParetoObjs(0))
-                    System.Diagnostics.Debugger.Break()
+                    If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
                 Catch ex As Exception
                     ShowMessage(ex, Nothing, "")
                 End Try
