@@ -183,7 +183,9 @@ Partial Module Optimization_Mod
             End If
         End If
 
-        FileClose(FileNumber)
+        If ToFile = True Then
+            FileClose(FileNumber)
+        End If
 
     End Sub
 
