@@ -140,7 +140,7 @@ Partial Module Optimization_Mod
             PrintLine(fNum, "NRIWK = ," & NRIWK)
             PrintLine(fNum, "ConstraintValue Bound = ," & UBound(ConstraintValue))
             For I = 1 To UBound(ConstraintValue)
-                If (IWK(I) <> 0) Then
+                If (ConstraintValue(I) <> 0) Then
                     PrintLine(fNum, "ConstraintValue (" & ToSTR(I) & ") = ," & ConstraintValue(I))
                 End If
             Next
@@ -254,7 +254,7 @@ Partial Module Optimization_Mod
             Debug.Print("NRIWK = ," & NRIWK)
             Debug.Print("ConstraintValue Bound = ," & UBound(ConstraintValue))
             For I = 1 To UBound(ConstraintValue)
-                If (IWK(I) <> 0) Then
+                If (ConstraintValue(I) <> 0) Then
                     Debug.Print("ConstraintValue (" & ToSTR(I) & ") = ," & ConstraintValue(I))
                 End If
             Next
