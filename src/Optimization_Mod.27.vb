@@ -1187,9 +1187,9 @@ Partial Module Optimization_Mod
                         End If
                     Case 1
                         If Direction = 1 Then
-                            GetGSCGoalOutParam = 9
+                            GetGSCGoalOutParam = 7
                         Else
-                            GetGSCGoalOutParam = 10
+                            GetGSCGoalOutParam = 8
                         End If
                     Case Else
                         WriteLog()
