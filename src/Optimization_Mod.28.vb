@@ -644,6 +644,8 @@ Partial Module Optimization_Mod
                                     'The pipe was typed into its own basis group somehow.
                                     PipeObj(SinglePipeIndex).LinkData = 0
                                 End If
+                            Else
+                                PipeObj(SinglePipeIndex).LinkData = 0
                             End If
                         End With
 
@@ -854,7 +856,7 @@ Partial Module Optimization_Mod
         LocalSelectedPipes = Graph.GetSelectedPipeTags
         ' Selected pipe tags are replaced in place by their PipeObj index through a linear search.
         ' A tag with no matching pipe stays as it was.
-        For A = 1 To LocalSelectedPipes.Length - 1
+        For A = 0 To LocalSelectedPipes.Length - 1
             For B = 1 To PipeObj.Length - 1
                 If PipeObj(B).Number = LocalSelectedPipes(A) Then
                     LocalSelectedPipes(A) = B
@@ -882,6 +884,7 @@ Partial Module Optimization_Mod
             Next
             FORMSizingPanel.ReloadActiveSizingPanel(SizingConfigPanel_Form.WorkspaceSizingChangeEnum.workspaceDesReqChanged)
         End If
+        UnitsPanel.Dispose()
 
     End Sub
 
