@@ -635,6 +635,7 @@ Partial Module Optimization_Mod
 
         ObjInNewGroup = False
         For iScen = 1 To ScenarioMgr.NumScenarios
+            ObjInNewGroup = False
             ' Disconnected descendants are skipped, so they keep whatever group data they had.
             If ScenarioMgr.IsScenarioADescendantOf(ScenarioMgr.Scenario(iScen).FullPath, ScenarioMgr.ActiveScenario.FullPath) And ScenarioMgr.Scenario(iScen).DisconnectedFlag = False Then
                 ' SETNEWGROUP PROCESS for a child of the active scenario
