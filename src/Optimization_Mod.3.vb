@@ -143,6 +143,7 @@ Partial Module Optimization_Mod
 
         ' ShowDialog blocks until the window is closed.
         INfoForm.ShowDialog()
+        INfoForm.Dispose()
 
     End Sub
 
@@ -223,7 +224,7 @@ Partial Module Optimization_Mod
 
         Dim TempPipeIndex As Integer
 
-        ReDim PipeTagArray(MaxPipeIndex)
+        If NumBasisPipeFound < 0 Then ReDim PipeTagArray(MaxPipeIndex)
         If EXE_Mode Then On Error Resume Next
 
         ' A negative count asks for a fresh search. Zero or more means a reset run, and the
@@ -412,7 +413,7 @@ Partial Module Optimization_Mod
 
         ' Info-only cost types at level 2 are indexed from 0 to Count - 1. Every other cost-type
         ' list is indexed from 1.
-        For Index = If(OptimizationData.OptimizeLevel = 2, 0, 1) To NumCostTypes
+        For Index = If(IsAutomatedSizingUsedAny() AndAlso OptimizationData.OptimizeLevel = 2, 0, 1) To NumCostTypes
 
             If IsAutomatedSizingUsedAny() Then
                 If OptimizationData.OptimizeLevel = 2 Then
