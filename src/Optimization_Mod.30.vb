@@ -391,6 +391,7 @@ Partial Module Optimization_Mod
         End If
 
         InfoForm = New General_Info_Form()
+        Using InfoForm
         If NumNoCost > 0 And ShowInfoForm Then
             With InfoForm
                 .Text = "Insufficient Pipe Objective Data"
@@ -417,6 +418,7 @@ Partial Module Optimization_Mod
             End With
             Return -30
         End If
+        End Using
 
         Return 0
     End Function
