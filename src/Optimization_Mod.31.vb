@@ -321,11 +321,13 @@ Partial Module Optimization_Mod
                 End If
             Next index
 
-            ' The new dictionary copies the key/value pairs, but its values are the same
-            ' OptCtrlInfo objects as in the source. A change to a particle swarm entry's ParamVal
-            ' therefore shows in both structures, while the DOT and GA entries above are rebuilt
-            ' as new objects.
-            PSCtrlData = New Dictionary(Of PSCtrlEnum, OptCtrlInfo)(OtherOptInfo.PSCtrlData)
+            ' The new dictionary holds the source's keys, and each value is rebuilt as a new
+            ' OptCtrlInfo object, like the DOT and GA entries above, so the two structures
+            ' do not share particle swarm entries.
+            PSCtrlData = New Dictionary(Of PSCtrlEnum, OptCtrlInfo)
+            For Each kvp In OtherOptInfo.PSCtrlData
+                PSCtrlData(kvp.Key) = If(kvp.Value Is Nothing, Nothing, New OptCtrlInfo(kvp.Value))
+            Next
 
             CommonSizeGroupType = OtherOptInfo.CommonSizeGroupType
             LockAfterRun = OtherOptInfo.LockAfterRun
@@ -391,7 +393,13 @@ Partial Module Optimization_Mod
             If OptLevelIsDiscrete <> OtherGSCData.OptLevelIsDiscrete Then Return False
             If ShowOnlyCommonSizingMethods <> OtherGSCData.ShowOnlyCommonSizingMethods Then Return False
 
-            ' PSCtrlData, PanelLockStatus, LockAfterRun and the junction manager are not compared,
+            If PSCtrlData.Count <> OtherGSCData.PSCtrlData.Count Then Return False
+            For Each kvp In PSCtrlData
+                If Not OtherGSCData.PSCtrlData.ContainsKey(kvp.Key) Then Return False
+                If kvp.Value.ParamVal <> OtherGSCData.PSCtrlData(kvp.Key).ParamVal Then Return False
+            Next
+
+            ' PanelLockStatus, LockAfterRun and the junction manager are not compared,
             ' so structures that differ only there count as equivalent.
             Return True
 
