@@ -9,7 +9,7 @@ Partial Module Optimization_Mod
     optobjCatEngineering = 11 'Engineering parameters
     optobjCatMonetary = 10 'Pipe Cost
     optobjCatNonMonetary = 12 'Health, environment, aesthetics, other non-monetary factors
-    optobjCatLastValue = optobjCatEngineering
+    optobjCatLastValue = optobjCatNonMonetary
   End Enum
   'Cost Database Costper Types
   Friend Enum costperEnum
