@@ -149,7 +149,7 @@ Partial Module Optimization_Mod
                         End If
 
                         'Assign a value based on an engineering measurement
-                        Select Case CostTypes(1)
+                        Select Case CostTypes(J)
                             Case optobjCostTypeEnum.optobjCostTypeFlowVolume
                                 With PipeObj(PipeIndex)
                                     ' Flow volume is area times length and always uses the solver
@@ -696,7 +696,7 @@ SimulateCostAtNextTimeStep:
                         Next
 
                         'Cumulative costs multiplied by ratio of total usage to simulated time
-                        If XTSEnabled And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS AndAlso CostTypes(J) = optobjCostTypeEnum.optobjCostTypeOperation Then
+                        If XTSEnabled And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS AndAlso CalledFromDisplay AndAlso CostTypes(J) = optobjCostTypeEnum.optobjCostTypeOperation Then
                             ' StartTime holds the system life in hours and EndTime holds the
                             ' simulated span in hours. Operation costs gathered over a shorter
                             ' simulation are scaled up to the full life. Example: 87600 h of life
