@@ -255,7 +255,7 @@ Partial Module Optimization_Mod
 
                     ' Later sections that report replace this topic, so the dialog's help follows
                     ' the last section added.
-                    .HelpTopic = HelpSource.HelpEnum.Candidate_Set_Panel
+                    .HelpTopic = HelpSource.HelpEnum.Pipe_Linking_Definition
                 End With
 
                 ' Code 1 is for MST collisions in Common Size Groups.
@@ -776,6 +776,7 @@ Partial Module Optimization_Mod
                 .LBL_Header.Text = "The following problems were found with this model:"
                 Call .ShowData(0, 0, True)
                 .ShowDialog()
+                .Dispose()
             End With
 
         ElseIf ShowInfoForm = True Then
