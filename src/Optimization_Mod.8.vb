@@ -1316,6 +1316,7 @@ Partial Module Optimization_Mod
                     MaxWidth = TextWidth
                 End If
             Next
+            BoldFont.Dispose()
             If MaxWidth > 0 Then
                 Grid.ColWidth(1) = MaxWidth
             End If
