@@ -39,6 +39,7 @@ Partial Module Optimization_Mod
         Dim col As Integer
         Dim NumSources As Integer
         Dim PipeCostSourceStartCol As Integer
+        Dim SourceIndex As Integer
 
         ''Check if Add Loss data is present
         For i = 1 To MaxPipeIndex
@@ -84,17 +85,19 @@ Partial Module Optimization_Mod
                     ReDim ObjType(NumSources)
                     ReDim ObjCostSource(NumSources)
 
+                    SourceIndex = 0
                     For i = 1 To .NumCostTypeAmounts(objtypesEnum.objtypePipe)
                         CostType = CType(.CostType(i), optobjCostTypeEnum)
                         ' Operation cost types get no column.
                         If CostType <> optobjCostTypeEnum.optobjCostTypeOperation Then
-                            strTitle(i) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe") & vbNewLine & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CostType))
-                            ObjType(i) = objtypesEnum.objtypePipe
-                            ObjCostSource(i) = CostType
+                            SourceIndex = SourceIndex + 1
+                            strTitle(SourceIndex) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe") & vbNewLine & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CostType))
+                            ObjType(SourceIndex) = objtypesEnum.objtypePipe
+                            ObjCostSource(SourceIndex) = CostType
                             If AddLossPresent Then
-                                strTitle(i + PipeCostSourceStartCol - 1) = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Fittings") & vbNewLine & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CostType))
-                                ObjType(i + PipeCostSourceStartCol - 1) = objtypesEnum.objtypeAddLoss
-                                ObjCostSource(i + PipeCostSourceStartCol - 1) = CostType
+                                strTitle(SourceIndex + PipeCostSourceStartCol - 1) = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Fittings") & vbNewLine & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CostType))
+                                ObjType(SourceIndex + PipeCostSourceStartCol - 1) = objtypesEnum.objtypeAddLoss
+                                ObjCostSource(SourceIndex + PipeCostSourceStartCol - 1) = CostType
                             End If
                         End If
                     Next i
