@@ -174,7 +174,7 @@ Friend Class OptionsSizingPrefs_UC
 
                 'Create color dialog box
                 With FORMMDI.CMDialogColor
-                    .Color = GRD_SizingColors.CellBackColor
+                    .Color = SelectedColors(GRD_SizingColors.Row - 1)
                     .FullOpen = True
                     UserResponse = .ShowDialog()
                     ' Cancel leaves the grid and SelectedColors unchanged.
