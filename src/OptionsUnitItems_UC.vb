@@ -257,6 +257,7 @@ Friend Class OptionsUnitItems_UC
                 UpdateUnitDescription(False)
             End If
         End With
+        UnitFm.Dispose()
 
 
     End Sub
