@@ -299,6 +299,7 @@ Partial Friend Class Orifice_Form
         If CHK_ExitOrifice.CheckState = CheckState.Checked Then
             Units_Mod.Load_Pressure_Units(CMB_BackPressureUnits)
             Units_Mod.Load_Temperature_Units(CMB_BackTemperatureUnits)
+            LBL_GasVentWarning.Visible = False
         Else
             ' Unchecking shows the gas vent warning and clears the back pressure. The back
             ' temperature text is kept.
