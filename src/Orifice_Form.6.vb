@@ -235,7 +235,7 @@ Partial Friend Class Orifice_Form
                 End If
             End If
             LBL_ConnectedPipe_Upstream.BackColor = ForeColor
-            LBL_ConnectedPipe_Downstream.BackColor = If(CHK_ExitOrifice.Checked, SystemColors.Control, GetHighlightColor())
+            LBL_ConnectedPipe_Downstream.BackColor = If(CHK_ExitOrifice.Checked, SystemColors.Control, ForeColor)
             TXT_Elevation.BackColor = BackColor
             If Not OPT_OrificeType_User.Checked Or OPT_Loss_Cd.Checked Or OPT_Loss_Cd_Inline.Checked Then
                 TXT_FlowArea.BackColor = BackColor
@@ -521,6 +521,7 @@ Partial Friend Class Orifice_Form
                 ' When no automated sizing is used, the combined option is shown as report only.
                 Case OptimizeType.OptAndCostReport
                     If IsAutomatedSizingUsedAny() Then
+                        OPT_IncludeCost_All.Checked = True
                     Else
                         OPT_IncludeCost_CostReportOnly.Checked = True
                     End If
