@@ -57,8 +57,8 @@ Partial Friend Class Orifice_Form
         UpdateLossValue()
         Exit Sub
 
-' Negative entries are flipped to positive and kept. Zero, values over 0.5 and non-numeric text
-' are cleared.
+' Negative entries down to -0.5 are flipped to positive and kept. Zero, other values beyond 0.5
+' in magnitude and non-numeric text are cleared.
 ErrHandler:
         'Warning of invalid data input
         ShowMessage(ErrMsgTxt, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
@@ -71,7 +71,7 @@ ErrHandler:
         'Select Data to Replace
         With TXT_R_D
             'Convert value to a positive number
-            If CSingle(.Text) < 0 Then
+            If CSingle(.Text) < 0 AndAlso CSingle(.Text) >= -0.5 Then
                 .Text = ToSTR(-CSingle(.Text))
             Else
                 .Text = ""
@@ -368,7 +368,8 @@ ErrHandler:
         ValidateInput(
             TXT_BackTemperature, New List(Of Func(Of String)) From {
             Function() If(Not TXT_BackTemperature.Enabled, Nothing, ValidateRequiredInput(TXT_BackTemperature)),
-            Function() ValidateNumericInput(TXT_BackTemperature)},
+            Function() ValidateNumericInput(TXT_BackTemperature),
+            Function() ValidateSpecWinTemperature(TXT_BackTemperature, CMB_BackTemperatureUnits)},
             TTP_InputInvalid)
     End Sub
     Private Sub ShowTooltip(Title As String, Tip As String, Optional Image As Bitmap = Nothing)
