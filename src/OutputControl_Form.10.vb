@@ -25,7 +25,7 @@ Partial Friend Class OutputControl_Form
 
             Cursor.Current = Cursors.WaitCursor
 
-            Dim fs As New SelectSpecial_Form(False)
+            Using fs As New SelectSpecial_Form(False)
             With fs
                 .AllowOnlyObjType = RENVEVIAObjectType.PipeObj   'Must be cast to integer
 
@@ -82,6 +82,7 @@ Partial Friend Class OutputControl_Form
                 LST_ShowPipes.SelectedIndex = -1
                 LST_ShowPipes.Visible = True
             End With
+            End Using
             ' The count is rebuilt from the final check state, after the copy-back.
             LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipes, MaxPipeIndex, "Selected:")
 
