@@ -68,14 +68,18 @@ Partial Friend Class OutputControl_Form
 		
 		' TempDelta is indexed one higher than LST_Deltas, so list item 0 matches TempDelta(1).
 		' Each field is swapped separately to keep the array in step with the reordered list.
-		SwapIntegers(TempDelta(UpIndex + 1).DeltaType, TempDelta(DownIndex + 1).DeltaType)
-		' JctDeltaUnits is a string, so it is swapped through s, which is free again after the
-		' list insert.
-		s = TempDelta(UpIndex + 1).JctDeltaUnits
-		TempDelta(UpIndex + 1).JctDeltaUnits = TempDelta(DownIndex + 1).JctDeltaUnits
-		TempDelta(DownIndex + 1).JctDeltaUnits = s
-		SwapIntegers(TempDelta(UpIndex + 1).UpJct, TempDelta(DownIndex + 1).UpJct)
-		SwapIntegers(TempDelta(UpIndex + 1).DownJct, TempDelta(DownIndex + 1).DownJct)
+		Dim i, Stp As Integer
+		If DownIndex > UpIndex Then Stp = 1 Else Stp = -1
+		For i = UpIndex To DownIndex - Stp Step Stp
+			SwapIntegers(TempDelta(i + 1).DeltaType, TempDelta(i + 1 + Stp).DeltaType)
+			' JctDeltaUnits is a string, so it is swapped through s, which is free again after the
+			' list insert.
+			s = TempDelta(i + 1).JctDeltaUnits
+			TempDelta(i + 1).JctDeltaUnits = TempDelta(i + 1 + Stp).JctDeltaUnits
+			TempDelta(i + 1 + Stp).JctDeltaUnits = s
+			SwapIntegers(TempDelta(i + 1).UpJct, TempDelta(i + 1 + Stp).UpJct)
+			SwapIntegers(TempDelta(i + 1).DownJct, TempDelta(i + 1 + Stp).DownJct)
+		Next i
 		
 	End Sub
 
@@ -286,6 +290,7 @@ BTN_MoveParameter_Down.Click
         With GRD_ScenarioColors
             If .Row = .Rows - 1 Then Exit Sub
             .RowPosition(.Row) = .Row + 1
+            .Row = .Row + 1
             .ShowCell(.Row, 0)
         End With
 
@@ -317,6 +322,7 @@ BTN_MoveParameter_Down.Click
         With GRD_ScenarioColors
             If .Row = 1 Then Exit Sub
             .RowPosition(.Row) = .Row - 1
+            .Row = .Row - 1
             .ShowCell(.Row, 0)
         End With
 
@@ -399,15 +405,17 @@ BTN_MoveParameter_Down.Click
         'open the file for output
         OutFile = New System.IO.StreamWriter(FORMMDI.CMDialogSave.FileName, False, System.Text.Encoding.Default) 'Open file for output
 
-        OutFile.WriteLine(AppNameVer & " Output Preferences")
-        ' The section header written here is the one LoadHeadingData looks for when the file is
-        ' loaded back.
-        OutFile.WriteLine(DatabaseObj(1).GetDBSectionHeader((GuidesDBSections.OutputPreferences), False))
+        Try
+            OutFile.WriteLine(AppNameVer & " Output Preferences")
+            ' The section header written here is the one LoadHeadingData looks for when the file is
+            ' loaded back.
+            OutFile.WriteLine(DatabaseObj(1).GetDBSectionHeader((GuidesDBSections.OutputPreferences), False))
 
-        Call SaveOutputPref(OutFile)
-
-        'close the data file
-        OutFile.Close()
+            Call SaveOutputPref(OutFile)
+        Finally
+            'close the data file
+            OutFile.Close()
+        End Try
 
         'change cursor type
         With BTN_OK
@@ -521,6 +529,7 @@ BTN_MoveParameter_Down.Click
 
         'get the file version
         Dim tempFileVersion As Integer
+        Try
         Call LoadHeadingData(InFile, DatabaseObj(1).GetDBSectionHeader((GuidesDBSections.OutputPreferences), False), tempFileVersion, False, False)
         ' Version 0 marks the old preferences format, which cannot be read, and the file is closed
         ' before exiting.
@@ -534,6 +543,10 @@ BTN_MoveParameter_Down.Click
         Dim DefaultCurrentUnit As Integer = 0
         Dim ReadMessage As String
         Call BuildOutputData(-1, OutputData, ReadMessage)
+        Catch
+            FileClose(InFile)
+            Throw
+        End Try
 
         'close the input file
         FileClose(InFile)
