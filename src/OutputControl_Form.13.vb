@@ -188,7 +188,7 @@ Partial Friend Class OutputControl_Form
         LoadFlag = True
         TBS_OutputType_Click(TBS_OutputType, New System.EventArgs)
         LoadFlag = False
-        Cursor.Current = Cursors.Default
+        Me.Cursor = Cursors.Default
 
         ' Focus is only moved to a button that is both visible and enabled.
         With BTN_OK
