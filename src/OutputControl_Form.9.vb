@@ -434,10 +434,10 @@ Partial Friend Class OutputControl_Form
             For i = 0 To .LST_ShowJcts.RENVEVIAList.Count - 1
                 k = .LST_ShowJcts.RENVEVIAList(i).Value
                 j = LST_ShowJcts.RENVEVIAListGetIndex(k)
-                If LST_ShowJcts.GetItemChecked(i) = True Then
-                    .LST_ShowJcts.SetItemChecked(j, True)
+                If LST_ShowJcts.GetItemChecked(j) = True Then
+                    .LST_ShowJcts.SetItemChecked(i, True)
                 Else
-                    .LST_ShowJcts.SetItemChecked(j, False)
+                    .LST_ShowJcts.SetItemChecked(i, False)
                 End If
             Next i
             ' The wait cursor is reset before the modal dialog so it is not shown while the user
@@ -450,7 +450,10 @@ Partial Friend Class OutputControl_Form
             'in CommonControls for more detail.
             CancelCheck = CommonControls.FormWasCancelled(MainForm)
             ' On cancel this form's junction checks are left exactly as they were.
-            If CancelCheck = True Then Exit Sub
+            If CancelCheck = True Then
+                MainForm.Dispose()
+                Exit Sub
+            End If
             'now transfer all selectspecial info backto this form
             LST_ShowJcts.Visible = False
             ' Items are matched through their Value and AFTListGetIndex, not by position, when
@@ -468,6 +471,7 @@ Partial Friend Class OutputControl_Form
             LST_ShowJcts.SelectedIndex = -1
             LST_ShowJcts.Visible = True
         End With
+        MainForm.Dispose()
 
         'update label which lets the user know the number of junctions displayed
         LBL_JctCount.Text = CommonControls.BuildSelectedItemCountDescription(LST_ShowJcts, MaxJctIndex, "Selected:")
