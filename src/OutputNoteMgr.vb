@@ -236,6 +236,7 @@ Friend Class OutputNoteMgr
             ' in the unchanged state.
             OutputNotesTable.Rows.Remove(FoundRow)
             OutputNotesTable.AcceptChanges()
+            retval = UniqueID
 
         Catch ex As Exception
             Return -1
@@ -413,6 +414,7 @@ Friend Class OutputNoteMgr
                         ' This skips to the next grid row; a parameter missing from the grid's
                         ' display order gets no note.
                         If idx <= -1 Then Continue For
+                        If OutputData.ShowResultsDiagCol = 1 AndAlso (CInt(row("NoteObjectType")) = objtypesEnum.objtypePipeHTOutput OrElse CInt(row("NoteObjectType")) = objtypesEnum.objtypePumpSummary) Then idx += 1
                         ' The cell data is read, given the note ID and written back, so the grid
                         ' holds the ID; changing the local copy alone does not update the cell.
                         Dim cl = CType(q.Grid.Cell(CellPropertySettings.flexcpData, i, idx), DradaVan.RENVEVIACellDataStruct)
