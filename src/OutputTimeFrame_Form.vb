@@ -69,6 +69,8 @@ Friend Class OutputTimeFrame_Form
 
         SetFonts(Me)
 
+        Me.KeyPreview = True
+
         Cancelled = False
 
         ' Any other value leaves both radio buttons unchecked.
