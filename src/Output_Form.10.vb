@@ -349,7 +349,9 @@ Partial Friend Class Output_Form
                 Select Case ObjType
                     Case objtypesEnum.objtypeSlurryOutput, objtypesEnum.objtypeSlurryTransient
                         If Not SlurryOutputParams(intOutputParameterIDX).UsesUnits Then Exit Sub
-                    Case objtypesEnum.objtypeJct, objtypesEnum.objtypeJctTransient
+                    Case objtypesEnum.objtypeJct
+                        If JctOutputParams(intOutputParameterIDX).TextOnlyOutput = True Then Exit Sub
+                    Case objtypesEnum.objtypeJctTransient
                         If JctTransOutputParams(intOutputParameterIDX).TextOnlyOutput = True Then Exit Sub
                     Case objtypesEnum.objtypePipe
                         If Not PipeOutputParams(intOutputParameterIDX).UsesUnits Then Exit Sub
