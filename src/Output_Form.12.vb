@@ -263,9 +263,11 @@ Partial Friend Class Output_Form
                             End If
                         Next
                     Else
+                        SortForm.Close()
                         Exit Sub
                     End If
                 Else
+                    SortForm.Close()
                     Exit Sub
                 End If
 
@@ -312,6 +314,7 @@ Partial Friend Class Output_Form
         ' the grid is rewritten, so its rows are still in their old order.
         System.Windows.Forms.Application.DoEvents()
         If SortForm.DialogResult = DialogResult.Cancel Then
+            GridData.Visible = True
             SortForm.Close()
             Return
         End If
@@ -334,6 +337,7 @@ Partial Friend Class Output_Form
 
         System.Windows.Forms.Application.DoEvents()
         If SortForm.DialogResult = DialogResult.Cancel Then
+            GridData.Visible = True
             SortForm.Close()
             Return
         End If
