@@ -206,13 +206,14 @@ Partial Friend Class Output_Form
                                        aNode.GetDisplayText(0) = "" Then Return
         ' Heading rows carry no ID in column 2. The walk goes into the first child, or else on to
         ' the next sibling, until it reaches a row with an ID.
-        While String.IsNullOrEmpty(aNode.GetDisplayText(2))
+        While aNode IsNot Nothing AndAlso String.IsNullOrEmpty(aNode.GetDisplayText(2))
             If aNode.HasChildren Then
                 aNode = aNode.FirstNode
             Else
                 aNode = aNode.NextNode
             End If
         End While
+        If aNode Is Nothing Then Return
         ' And binds tighter than Or. An entry is skipped when it names a scenario other than the
         ' current one, or when its ID is "-1". Entries with a blank scenario are still located.
         If Not String.IsNullOrEmpty(aNode.GetDisplayText(3)) And aNode.GetDisplayText(3) <> ScenarioMgr.CurrentPathName Or aNode.GetDisplayText(2) = "-1" Then Return
