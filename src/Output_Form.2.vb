@@ -523,7 +523,8 @@ Partial Friend Class Output_Form
             GlobalDeclarations.NoteForm.LoadNote(CellData.NoteId)
 
             ' Clipboard.SetText throws when the note text is Nothing or empty.
-            Clipboard.SetText(OutputNotesMgr.NoteSelect(CellData.NoteId).NoteText)
+            Dim NoteText As String = OutputNotesMgr.NoteSelect(CellData.NoteId).NoteText
+            If Not String.IsNullOrEmpty(NoteText) Then Clipboard.SetText(NoteText)
 
         End If
 
