@@ -234,12 +234,12 @@ Partial Friend Class Output_Form
 
                 Case ComponentData.objtypesEnum.objtypeGSCVariable
 
-                    ' Variables index PipeObj and JctObj with ObjectIndex directly, with no tag
-                    ' lookup.
+                    ' ObjectIndex indexes VariableObj, so the pipe or junction is found from the
+                    ' variable's ObjectTag through PipeIndexFromTag or JctIndexFromTag.
                     If GSCManager.VariableObj(ObjectIndex).ObjectType = PIPE_TYPE Then
-                        Label = "P" & PipeObj(ObjectIndex).Number
+                        Label = "P" & PipeObj(PipeIndexFromTag(GSCManager.VariableObj(ObjectIndex).ObjectTag)).Number
                     Else
-                        Label = "J" & JctObj(ObjectIndex).Number
+                        Label = "J" & JctObj(JctIndexFromTag(GSCManager.VariableObj(ObjectIndex).ObjectTag)).Number
                     End If
 
                 Case Else
