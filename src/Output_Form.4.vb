@@ -322,7 +322,7 @@ Partial Friend Class Output_Form
                     End With
                     OpenSpecWindow(-1, -1, specwinUsageEnum.specwinUsageDataReview)
                 End If
-            Else
+            ElseIf .MouseDownRow = 0 And .MouseDownCol > 0 Then
                 Dim row As Integer
                 Dim col As Integer
                 Dim index As Integer
