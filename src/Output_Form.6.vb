@@ -26,6 +26,7 @@ Partial Friend Class Output_Form
             If (.MouseDownRow > 0) And (.MouseDownCol > 0) Then
                 'cell click, display results diagram
                 PipeIndex = .RowData(.MouseDownRow)
+                If PipeIndex <= 0 Then Exit Sub
                 Dim ResultsDiagram As New ResultsDiagram_Form
                 ResultsDiagram.SetupPipeHeatTransfer(PipeIndex)
                 ResultsDiagram.ShowDialog(FORMOutput)
@@ -315,10 +316,10 @@ Partial Friend Class Output_Form
                                   GlobalDeclarations.specwinUsageEnum.specwinUsageDataReview)
                 End If
             Else
-                ' Any other hit, including a column header, goes to the units dialog. Column 0 and
-                ' columns without a parameter exit first.
+                ' Any other hit, including a column header, goes to the units dialog. Column 0, hits
+                ' outside the rows and columns without a parameter exit first.
                 Row = .MouseDownRow : Col = .MouseDownCol
-                If Col = 0 Then Exit Sub
+                If (Col = 0) Or (Row < 0) Then Exit Sub
                 Dim OutputParameterIndex As Integer = GetOutputParameterIndex(ComponentData.objtypesEnum.objtypePipe, Col)
                 If OutputParameterIndex = -1 Then Exit Sub
                 Dim ChangeUnits As New ChangeUnits_Form
@@ -398,9 +399,10 @@ Partial Friend Class Output_Form
                                   GlobalDeclarations.specwinUsageEnum.specwinUsageDataReview)
                 End If
             Else
-                ' Every hit not handled above is treated as a column header. A column with no
-                ' parameter exits through the -1 check.
+                ' Every hit not handled above, except one outside the rows, is treated as a column
+                ' header. A column with no parameter exits through the -1 check.
                 Row = .MouseDownRow : Col = .MouseDownCol
+                If Row < 0 Then Exit Sub
                 Dim OutputParameterIndex As Integer = GetOutputParameterIndex(ComponentData.objtypesEnum.objtypePipeTransient, Col)
                 If OutputParameterIndex = -1 Then Exit Sub
                 Dim ChangeUnits As New ChangeUnits_Form
@@ -453,7 +455,7 @@ Partial Friend Class Output_Form
 
             Else
                 Row = .MouseDownRow : Col = .MouseDownCol
-                If Col = 0 Then Exit Sub
+                If (Col = 0) Or (Row < 0) Then Exit Sub
                 OutputParameter = GetOutputParameterIndex(ComponentData.objtypesEnum.objtypeForceSet, Col)
                 ' The time columns have no output parameter of their own. Their units follow the
                 ' Simulation Duration setting, so a message is shown instead of the dialog.
