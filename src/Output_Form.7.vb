@@ -378,6 +378,7 @@ Partial Friend Class Output_Form
                 .SelectedIndex = 0
             Else
                 ' With no pipes to show, the picker is hidden and no item is selected.
+                .BindEnd()
                 .Visible = False
             End If
         End With
