@@ -41,7 +41,7 @@ Partial Friend Class Output_Form
 				For j = 1 To ComponentData.OutputData.DisplayOrderPipeTrans.Length - 1
 					With ComponentData.OutputData.DisplayOrderPipeTrans(j)
 						If ComponentData.OutputData.DisplayOrderPipeTrans(j).TransMaxMinGridCol <> 0 Then
-							Dim EndTransAcross As Integer = Integer.MinValue
+							Dim EndTransAcross As Integer = 0
 							Dim K As Integer = j + 1
 							' The scan stops at the first later entry whose start column is
 							' positive, or at the end of the array.
@@ -306,9 +306,11 @@ Partial Friend Class Output_Form
 		' Nothing has been written before this point, so Cancel leaves both the step size and the
 		' tolerances unchanged.
 		If GSCResult <> DialogResult.OK Then
+			GeneralRadioButtonsFrm.Dispose()
 			Exit Sub
 		End If 'gsc_radio
 		OptChosen = GeneralRadioButtonsFrm.OptChosen
+		GeneralRadioButtonsFrm.Dispose()
 		' OptChosen is zero-based against the option labels. 0 is the step size, 1 is the
 		' tolerances, and 2 is both. With only one option shown, only the step size can be chosen.
 		If OptChosen = 0 Or OptChosen = 2 Then
