@@ -554,7 +554,7 @@ NextPF:	Next PF
 		Combo.BindStart()
 		With ComponentData.PipeOutputParams(Index)
 			' A UnitType of -1 marks a parameter without units, so no unit list is loaded.
-			If .UnitType = -1 Then Exit Sub
+			If .UnitType = -1 Then Combo.BindEnd() : Exit Sub
 			Call LoadUnitsInCombo(Combo, .UnitType)
 			Combo.BindEnd()
 			' The given units are selected only when they are known, and the list index is forced
@@ -586,7 +586,7 @@ NextPF:	Next PF
 		If EXE_Mode Then On Error Resume Next
 		Combo.BindStart()
 		With ComponentData.PipeTransOutputParams(Index)
-			If .UnitType = -1 Then Exit Sub
+			If .UnitType = -1 Then Combo.BindEnd() : Exit Sub
 			Call LoadUnitsInCombo(Combo, .UnitType)
 			Combo.BindEnd()
 			If UnitsExist(Units) Then
@@ -604,7 +604,7 @@ NextPF:	Next PF
 		If EXE_Mode Then On Error Resume Next
 		Combo.BindStart()
 		With ComponentData.JctOutputParams(Index)
-			If .UnitType = -1 Then Exit Sub
+			If .UnitType = -1 Then Combo.BindEnd() : Exit Sub
 			Call LoadUnitsInCombo(Combo, .UnitType)
 			If UnitsExist(Units) Then
 				' force change of list index, so changes are recognized
