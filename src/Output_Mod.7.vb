@@ -94,7 +94,6 @@ Partial Module Output_Mod
             Select Case SolutionData.FlowType
                 Case eFlowMethod.FLOW_NO_BALANCE
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Mass Flow Rate Tolerance") & "= " & ToSTR(SolutionData.AbsFlow) & " " & GetCustomDisplayUnit(SolutionData.FlowUnits.Trim))
-                    .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Mass Flow Rate Tolerance") & "= " & ToSTR(SolutionData.AbsFlow) & " " & GetCustomDisplayUnit(SolutionData.FlowUnits.Trim))
 
                 Case eFlowMethod.FLOW_RELATIVE
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Mass Flow Rate Tolerance") & "= " & ToSTR(SolutionData.RelFlow) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
