@@ -85,9 +85,8 @@ Friend Class PCFObject
 
         'IF the CENTRE-POINT is not the first point, then put it first
         If a(0).Trim = "CENTRE-POINT" And PCFPoints.Count > 0 Then
-            ' Only exactly five tokens give the centre point a diameter. Six or more give it
-            ' 0, while the other branch reads the fifth token for any length of five or more.
-            If a.Length = 5 Then
+            ' Five or more tokens give the centre point a diameter, as in the other branch.
+            If a.Length >= 5 Then
                 PCFPoints.Insert(1, New PCFPoint(a(0).Trim, X, Y, Z, Val(a(4).Trim), ""))
             Else
                 PCFPoints.Insert(1, New PCFPoint(a(0).Trim, X, Y, Z, 0, ""))
