@@ -317,6 +317,7 @@ Class PCFObjects
                     End If
                 End If
             Next
+            If PCFObj.PCFObjectType <> PCFObjectTypeEnum.None OrElse PCFObj.PCFPoints.Count > 0 Then Me.Add(PCFObj)
         Next
 
         ' This runs once after all files are read, so ITEM-CODE blocks from any file can supply
@@ -545,7 +546,7 @@ Class PCFObjects
 
                     PipeDia = PCFObj.PropDiameter
                     If PipeDia < CalcSmallestPipeDiameterOverride Then 'nothing pipes
-                        MarkedForRemoval.Add(PCFObj)
+                        If Not MarkedForRemoval.Contains(PCFObj) Then MarkedForRemoval.Add(PCFObj)
                     Else
                         If PipeDia < SortMinY Then SortMinY = PipeDia
                     End If
@@ -611,6 +612,7 @@ Class PCFObjects
                 PCFObj.FindPropertyElevation(CoordUnits)
 
                 ItemCode = PCFObj.FindItemCode() 'get the itemcode for this pipe...
+                ItemName = ""
 
                 For Each pc As PCFObject In Me 'find the corresponding ITEM-CODE property
                     If pc.PCFObjectType = PCFObjectTypeEnum.ItemCode Then
@@ -775,7 +777,7 @@ Class PCFObjects
     ''' grows from its end until the end reaches a junction centre or nothing connects, then grows
     ''' from its start in the same way; the next unused pipe then starts a new chain. Pipes are
     ''' taken out of the list first, so if an exception escapes the outer Try, pipes not yet
-    ''' re-added are not restored.
+    ''' re-added are put back unjoined and the error is shown.
     ''' </summary>
     Friend Sub MakeCombinedPipes()
 
@@ -999,6 +1001,12 @@ Class PCFObjects
                 End If
             Loop
         Catch ex As Exception
+            If TempPipeList IsNot Nothing Then
+                If O IsNot Nothing AndAlso Not Me.Contains(O) Then Me.Add(O)
+                Me.AddRange(TempPipeList)
+            End If
+            Dim dummy As Object
+            ShowMessage(ex, dummy, "")
         End Try
     End Sub
     ''' <summary>
@@ -1120,7 +1128,7 @@ Class PCFObjects
                             Ponechain = False
                             Exit For
                         ElseIf TempPipeList(index).PCFPointEnd.CompareTo(O.PCFPointEnd) = 0 Then
-                            O.PCFPoints.Add(TempPipeList(index).PCFPointEnd)
+                            O.PCFPoints.Add(TempPipeList(index).PCFPointStart)
                             TempPipeList.RemoveAt(index)
                             Ponechain = False
                             Exit For
@@ -1138,6 +1146,7 @@ Class PCFObjects
 
             If TempPipeList.Count = 0 Then
                 EndJunction = True
+                Me.Add(O)
             Else
                 Me.Add(O)
                 O = TempPipeList(0)
