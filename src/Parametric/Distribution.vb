@@ -63,22 +63,12 @@ Public Class Distribution
                     newValues.Add(StartAt + (i * Increment))
                 Next
             Case Distribution.Distributions.LinearStartIncrementStop
-                Dim tempVal = StartAt
-                ' IsDefined requires the increment's sign to point toward StopAt, which is what
-                ' lets either loop end. For example, Start 10, Stop 4, Increment -2 gives 10, 8,
-                ' 6, 4.
-                If StopAt > StartAt Then
-                    Do While tempVal <= StopAt
-                        newValues.Add(tempVal)
-                        tempVal += Increment
-                    Loop
-                Else
-                    Do While tempVal >= StopAt
-                        newValues.Add(tempVal)
-                        tempVal += Increment
-                    Loop
-
-                End If
+                ' IsDefined requires the increment's sign to point toward StopAt, so
+                ' ActualEvalCount gives the number of steps. For example, Start 10, Stop 4,
+                ' Increment -2 gives 10, 8, 6, 4.
+                For i = 0 To ActualEvalCount - 1
+                    newValues.Add(StartAt + (i * Increment))
+                Next
             Case Distribution.Distributions.GeometricStartStopCountGrowth
                 ' A growth rate of 1 would make r - a zero below, so spacing falls back to linear.
                 If Me.GrowthRate = 1 Then
