@@ -223,7 +223,7 @@ Public Class Manager
 
             For Each paraForm As ParametricProgress_Form In Application.OpenForms.OfType(Of ParametricProgress_Form)
                 If Not paraForm.Cancelled Then
-                    If _refreshStopWatch.Elapsed.Milliseconds > 250 OrElse force Then
+                    If _refreshStopWatch.Elapsed.TotalMilliseconds > 250 OrElse force Then
                         paraForm.OverwriteLogLine("Transient Progress: " & opsDone.ToString & " / " & opsTotal.ToString)
                         _refreshStopWatch.Restart()
                     End If
@@ -259,6 +259,7 @@ Public Class Manager
 
             'create backup of all inputs so we can restore after run
             paraForm.AppendLineToLog("Saving initial inputs")
+            Dim backedUp As New HashSet(Of Tuple(Of Integer, Integer))
             ' Backup pass. Each value read here is what the restore pass writes back after the
             ' runs.
             For indIndex = 0 To SelectedStudy.Independents.Count - 1
@@ -323,12 +324,13 @@ Public Class Manager
 
                             ' OriginalValue is only stored when both the read and the parse
                             ' succeed. Otherwise it keeps whatever it held before, and the restore
-                            ' pass still writes it.
+                            ' pass skips it.
                             If parsedOK AndAlso getOK Then
                                 'there is a value to restore
                                 paraForm.AppendLineToLog(WriteStr)
                                 param.OriginalValue = oldVal
                                 param.OriginalUnits = oldValUnits
+                                backedUp.Add(Tuple.Create(indIndex, i))
                             Else
                                 paraForm.AppendLineToLog(WriteStr, Drawing.Color.Red)
                                 If Not parsedOK Then paraForm.AppendLineToLog($"Error: value '{oldValStr}' could not be parsed", Drawing.Color.Red)
@@ -559,6 +561,7 @@ Public Class Manager
                             End If
                         Catch ex As Exception
                             paraForm.AppendLineToLog($"Generic Error reading dependent #{dntIndex}: {ex.Message}", Drawing.Color.Red)
+                            depList.Add(Single.NaN)
                         End Try
                     Else
                         ' there is NO final value, set all to NaN
@@ -591,6 +594,8 @@ Public Class Manager
                         If param.APIParameter.ObjectType = AFTAPIParameters.APIParamObj.TransientEventDataPoint Then
                             paraForm.AppendLineToLog($"CAUTION: Parameter '{param.Name}' set a transient event data point. This data cannot be restored automatically.", Drawing.Color.OrangeRed)
                             paraForm.AppendLineToLog($"{vbTab}The last value from the distribution still exists on the target table.", Drawing.Color.OrangeRed)
+                        ElseIf Not backedUp.Contains(Tuple.Create(indIndex, i)) Then
+                            paraForm.AppendLineToLog($"Initial input for '{param.Name}' was not read, so it cannot be restored.", Drawing.Color.Red)
                         Else
 
                             Dim newValUnits, errorStr As String
