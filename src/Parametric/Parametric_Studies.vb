@@ -224,9 +224,9 @@ Namespace Parametric
 
             ' Out-of-range indices are clamped rather than rejected.
             If toMoveIndex < 0 Then toMoveIndex = 0
-            If toMoveIndex > Dependents.Count Then toMoveIndex = Dependents.Count
+            If toMoveIndex > Dependents.Count - 1 Then toMoveIndex = Dependents.Count - 1
             If targetIndex < 0 Then targetIndex = 0
-            If targetIndex > Dependents.Count Then targetIndex = Dependents.Count
+            If targetIndex > Dependents.Count - 1 Then targetIndex = Dependents.Count - 1
 
             Dim movedDependent As ParamDependent
 
@@ -717,10 +717,9 @@ Namespace Parametric
                 DiffList.Add(New Tuple(Of String, String, String)("Distribution - " & diff.Item1, diff.Item2, diff.Item3))
             Next
 
-            ' These two rows are appended even when the values match, so this list always has at
-            ' least two entries.
-            DiffList.Add(New Tuple(Of String, String, String)("Original Value - ", CStr(oldItem.OriginalValue), CStr(newItem.OriginalValue)))
-            DiffList.Add(New Tuple(Of String, String, String)("Original Units - ", oldItem.OriginalUnits, newItem.OriginalUnits))
+            ' These two rows are appended only when the values differ.
+            If oldItem.OriginalValue <> newItem.OriginalValue Then DiffList.Add(New Tuple(Of String, String, String)("Original Value - ", CStr(oldItem.OriginalValue), CStr(newItem.OriginalValue)))
+            If oldItem.OriginalUnits <> newItem.OriginalUnits Then DiffList.Add(New Tuple(Of String, String, String)("Original Units - ", oldItem.OriginalUnits, newItem.OriginalUnits))
 
             Return DiffList
 
