@@ -125,11 +125,11 @@ Partial Module Optimization_Mod
                         ShiftArrayBase(WK, WK_Base0, False, NRWK)
                         ShiftArrayBase(IWK, IWK_Base0, False, NRIWK)
                     End If
-                    ' Only after the initializing call are the first 20 entries of IPRM and RPRM
+                    ' Only after the initializing call are entries 0 to 20 of IPRM and RPRM
                     ' kept in the Save arrays.
                     If IsInitCall Then 'initialize strategy options
-                        System.Array.Copy(IPRM, IPRMSaveContinuous, 20)
-                        System.Array.Copy(RPRM, RPRMSaveContinuous, 20)
+                        System.Array.Copy(IPRM, IPRMSaveContinuous, 21)
+                        System.Array.Copy(RPRM, RPRMSaveContinuous, 21)
                     End If
                 Case OptimizationMethodEnum.OptimizationMethodGA
                     ' While a finite-difference gradient is being built, GetGradient stays True
@@ -248,8 +248,8 @@ Partial Module Optimization_Mod
                     ShiftArrayBase(IWK, IWK_Base0, False, NRIWK)
                 End If
                 If IsInitCall Then 'initialize strategy options
-                    System.Array.Copy(IPRM, IPRMSaveContinuous, 20)
-                    System.Array.Copy(RPRM, RPRMSaveContinuous, 20)
+                    System.Array.Copy(IPRM, IPRMSaveContinuous, 21)
+                    System.Array.Copy(RPRM, RPRMSaveContinuous, 21)
                 End If
                 If IPRM(19) >= 0 Then
                     FunctionCalls = FunctionCalls + 1
