@@ -173,13 +173,13 @@ Partial Module Optimization_Mod
         NODE2 = 0
         N1 = 0
 
-        ' The 20-element copies below throw unless IPRM, RPRM and both save arrays hold at least
-        ' 20 elements.
+        ' The 21-element copies below throw unless IPRM, RPRM and both save arrays hold at least
+        ' 21 elements.
         GAFailed = False
 
         'Save Print level and .rst level for re-setting after Discrete optimization completed
-        Array.Copy(IPRM, IPRMSaveDiscrete, 20)
-        Array.Copy(RPRM, RPRMSaveDiscrete, 20)
+        Array.Copy(IPRM, IPRMSaveDiscrete, 21)
+        Array.Copy(RPRM, RPRMSaveDiscrete, 21)
 
     End Sub
 
