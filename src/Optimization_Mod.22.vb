@@ -613,8 +613,8 @@ Partial Module Optimization_Mod
                 .LBL_OptMethod.Text = .LBL_OptMethod.Text & ", Generations = " & ToSTR(NearLong(OptimizationData.GACtrlData(3).ParamVal, True))
             End If
         End With
-        Array.Copy(IPRM, IPRMSaveDiscrete, 20)
-        Array.Copy(RPRM, RPRMSaveDiscrete, 20)
+        Array.Copy(IPRM, IPRMSaveDiscrete, 21)
+        Array.Copy(RPRM, RPRMSaveDiscrete, 21)
         'Pareto Optimization Initialize
         ReDim X_User(tal * NumDesignVariables)
         ReDim valnParetoArray(tal * NumDesignVariables)
