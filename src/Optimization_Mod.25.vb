@@ -289,7 +289,9 @@ Partial Module Optimization_Mod
             Debug.Print("N1 = ," & N1)
 
         End If
-        FileClose(fNum)
+        If ToFile Then
+            FileClose(fNum)
+        End If
 
         Exit Sub
     End Sub
