@@ -310,6 +310,7 @@ Partial Module Optimization_Mod
         'so don't need to check for it each iteration.
         'Use new form that has pointer to listbox rather than listbox directly
         InfoForm = New General_Info_Form
+        Using InfoForm
 
         ' With ShowInfoForm False, the lines go into the form's list but no dialog is shown.
         If NumberOfNoCostPipes > 0 And ShowInfoForm Then
@@ -355,6 +356,7 @@ Partial Module Optimization_Mod
             End With
             Return Optimizer.SolverStatusEnum.Normal
         End If
+        End Using
 
         Return 0
 
