@@ -231,4 +231,54 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
+    ' Issue 70 (Optimization_Mod.28.vb): P1 and P2 moved into a new common size group on the
+    ' Size/Cost Assignments page are linked (one the group's basis, the other to it); the sizing
+    ' window's Undo takes both out of the group again and leaves neither linked.
+    <Test>
+    Public Sub UndoingAMoveIntoACommonSizeGroupUnlinksThePipes()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddAssignedPressure(Api, 3, 900, 200, "80")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "1000")
+        Dim Assignments As SizingCostAssignments_UC = Nothing
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_Sizing.PerformClick()
+                                     CType(ShownPage(), SizingObjective_UC).OPT_Size.PerformClick()
+                                     CType(ShownPage(), SizingObjective_UC).OPT_Obj_PipeWeight.PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelSizeCostAssignments)
+                                     Assignments = CType(ShownPage(), SizingCostAssignments_UC)
+                                     Assignments.BTN_Select_All.PerformClick()
+                                     CType(Assignments.Controls.Find("BTN_AlwaysInclude", True)(0), Button).PerformClick()
+                                 End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Log = RunWithDialogs(Sub() Assignments.BTN_NewGroup.PerformClick(),
+            Function(F)
+                If Not TypeOf F Is General_Textbox_Form Then Return False
+                CType(F, General_Textbox_Form).TXT_Name.Text = "CSG70"
+                CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        ' Move Selected, then the group's entry in its menu.
+        Log = RunWithDialogs(Sub()
+                                 Assignments.BTN_Select_All.PerformClick()
+                                 GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Assignments.BTN_MoveSelected, {EventArgs.Empty})
+                                 GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Assignments.mGroupNameList,
+                                     {New ToolStripItemClickedEventArgs(Assignments.mGroupNameList.Items.Cast(Of ToolStripItem).Single(Function(I) I.Text = "CSG70"))})
+                                 Assignments.mGroupNameList.Close()
+                             End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Dim Group As Integer = ComponentData.WkspGroups.GetGroupNameIndex("CSG70", Group_Cls.grouptypeEnum.grouptypeCommonSize)
+        Assert.That(ComponentData.WkspGroups.Group(Group).NumPipes, [Is].EqualTo(2))
+        Assert.That({PipeObj(1).LinkData, PipeObj(2).LinkData}, [Is].EqualTo({-1, PipeObj(1).Number}))
+
+        Log = RunWithDialogs(Sub() FORMSizingPanel.BTN_Undo.PerformClick())
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(ComponentData.WkspGroups.Group(Group).NumPipes, [Is].EqualTo(0))
+        Assert.That({PipeObj(1).LinkData, PipeObj(2).LinkData}, [Is].EqualTo({0, 0}))
+        NewModelClearingOutput()
+    End Sub
+
 End Class
