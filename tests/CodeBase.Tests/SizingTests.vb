@@ -245,6 +245,7 @@ Public Class SizingTests
         Dim Assignments As SizingCostAssignments_UC = Nothing
         Dim Log = RunWithDialogs(Sub()
                                      FORMMDI.tb_Window_Sizing.PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
                                      CType(ShownPage(), SizingObjective_UC).OPT_Size.PerformClick()
                                      CType(ShownPage(), SizingObjective_UC).OPT_Obj_PipeWeight.PerformClick()
                                      ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelSizeCostAssignments)
@@ -274,7 +275,12 @@ Public Class SizingTests
         Assert.That(ComponentData.WkspGroups.Group(Group).NumPipes, [Is].EqualTo(2))
         Assert.That({PipeObj(1).LinkData, PipeObj(2).LinkData}, [Is].EqualTo({-1, PipeObj(1).Number}))
 
-        Log = RunWithDialogs(Sub() FORMSizingPanel.BTN_Undo.PerformClick())
+        ' The sizing window's Undo, then back to the first step, where the window opens again
+        ' for later tests.
+        Log = RunWithDialogs(Sub()
+                                 FORMSizingPanel.BTN_Undo.PerformClick()
+                                 ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                             End Sub)
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(ComponentData.WkspGroups.Group(Group).NumPipes, [Is].EqualTo(0))
         Assert.That({PipeObj(1).LinkData, PipeObj(2).LinkData}, [Is].EqualTo({0, 0}))
