@@ -94,7 +94,7 @@ Public Class SizingTests
     ' shipped steel, 4 in Sch 40; pipe weight; P1 sized from a candidate set of the steel's Sch 40
     ' sizes; a design requirement on P1, mass flow at least Flow lbm/s; continuous or discrete
     ' sizing), then Analysis > Run; returns the run's log.
-    Private Function SizeP1ForAFlowOf(ByVal Flow As Integer, ByVal Discrete As Boolean) As DialogLog
+    Private Function SizeP1ForAFlowOf(ByVal Flow As Integer, ByVal Discrete As Boolean, Optional ByVal BeforeRun As Action = Nothing) As DialogLog
         Dim Api = NewAirModel()
         AddAssignedPressure(Api, 1, 100, 200, "100")
         AddAssignedPressure(Api, 2, 500, 200, "90")
@@ -196,6 +196,7 @@ Public Class SizingTests
             Assert.That({.NumConstraintParams, .ConstraintValue(1), .ConstraintUnits(1)}, [Is].EqualTo({1, Flow, "lbm/sec"}))
         End With
 
+        If BeforeRun IsNot Nothing Then BeforeRun()
         LastProgress = Nothing
         Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "Sizing" & Guid.NewGuid().ToString("N") & ".aro")
         Return RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
@@ -285,6 +286,53 @@ Public Class SizingTests
         Assert.That(ComponentData.WkspGroups.Group(Group).NumPipes, [Is].EqualTo(0))
         Assert.That({PipeObj(1).LinkData, PipeObj(2).LinkData}, [Is].EqualTo({0, 0}))
         NewModelClearingOutput()
+    End Sub
+
+    ' Issue 70 (Optimization_Mod.15.vb): continuous sizing takes its design variable scaling from
+    ' its own controls. Goal seek's Desired Design Variable Scaled Values set to 1 in Analysis
+    ' Setup, then goal seek ignored: sizing P1, its own setting at 0 as a new model has it (0 or
+    ' less: no scaling), runs with the solver's scaling off (IPRM(2) = -1 among the parameters
+    ' it used).
+    <Test>
+    Public Sub ContinuousSizingTakesItsOwnDesignVariableScaling()
+        Dim OldGSC As Boolean = GSCEnabled
+        Dim OldScale As Double? = Nothing
+        Try
+            Dim Log = SizeP1ForAFlowOf(3, False,
+                Sub()
+                    OldScale = GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal
+                    GSCEnabled = True
+                    Try
+                        Dim SetupLog = RunWithDialogs(Sub() FORMMenus.tb_Analysis_GSC_USE.PerformClick())
+                        Assert.That(SetupLog.Failure, [Is].Null)
+                        SetupLog = RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
+                            Function(F As Form)
+                                If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                                For Each Title In {"Goal Seek and Control", "Numerical Controls"}
+                                    Dim Label As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith(Title))
+                                    GetType(Label).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Label, {EventArgs.Empty})
+                                Next
+                                F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_GSCNumericalCtrlsUC)().First().TXT_DVScaledValue.Text = "1"
+                                CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                                Return True
+                            End Function)
+                        Assert.That(SetupLog.Failure, [Is].Null)
+                        SetupLog = RunWithDialogs(Sub() FORMMenus.tb_Analysis_GSC_Ignore.PerformClick())
+                        Assert.That(SetupLog.Failure, [Is].Null)
+                    Finally
+                        GSCEnabled = OldGSC
+                    End Try
+                    Assert.That(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal, [Is].EqualTo(1))
+                    Assert.That(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal, [Is].EqualTo(0))
+                End Sub)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(LastProgress, Does.StartWith("Solution Progress - Continuous Sizing Complete: "))
+            Assert.That(IPRMSaveContinuous(2), [Is].EqualTo(-1))
+            NewModelClearingOutput()
+        Finally
+            ' Later tests find goal seek's scaling as it was.
+            If OldScale.HasValue Then GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal = OldScale.Value
+        End Try
     End Sub
 
 End Class
