@@ -195,4 +195,26 @@ Public Class WorkspacePanelTests
         Assert.That(Mgr.GetAnnotationIndex(A.GoAnnotation), [Is].EqualTo(0))
     End Sub
 
+    ' View > Zoom Out from just above 1% (reached by zooming out to 1% and below, then in twice)
+    ' makes the workspace smaller (it jumped to 10%).
+    <Test>
+    Public Sub ZoomOutJustAboveOnePercentShrinksTheWorkspace()
+        StartBehindLicenceCheck()
+        Dim Ws As AFTDiagram = FORMWorkspace.DiagramWS
+        Try
+            For i As Integer = 1 To 40
+                If Ws.DocScale < 0.01F Then Exit For
+                FORMMDI.tb_View_ZoomOut.PerformClick()
+            Next
+            FORMMDI.tb_View_ZoomIn.PerformClick()
+            FORMMDI.tb_View_ZoomIn.PerformClick()
+            Dim Before As Single = Ws.DocScale
+            Assert.That(Before, [Is].GreaterThan(0.01F).And.LessThan(0.02F))
+            FORMMDI.tb_View_ZoomOut.PerformClick()
+            Assert.That(Ws.DocScale, [Is].LessThan(Before))
+        Finally
+            FORMMDI.tb_View_ZoomNormal.PerformClick()
+        End Try
+    End Sub
+
 End Class
