@@ -121,7 +121,8 @@ Partial Friend Class HeatExchanger
                 End If
 
             Case LossTypeEnum.ZeroLoss
-                '    no heat exchanger loss term: do nothing 
+                '    no heat exchanger loss term: nothing to check
+                mvarPropDefStatus(mvarNumPropDefs) = ReturnCodeEnum.PropDefOK
 
         End Select
 
