@@ -272,4 +272,26 @@ Public Class ModelFileTests
         Assert.That(CurrentGraphSets.Single(Function(G) G.Name = "Moved Graph").Group, [Is].EqualTo("Folder 1"))
     End Sub
 
+    ' Issue 70 (HeatExchangerLink.vb): a valid thermal link that File > Save As writes is still
+    ' valid after File > Open (its "True" was read as a number, which made it invalid).
+    <Test>
+    Public Sub ValidThermalLinkRoundTrip()
+        BuildThreeJunctionModel()
+        Dim Manager = SolutionUtilitiesData.HeatExchangerLinkManager
+        Manager.RunCrossAppHXLinking = True
+        Dim Link = Manager.AddLink()
+        Manager(Link).LinkID = Manager.GetLinkIDToUse()
+        Manager(Link).FathomJctTag = 12
+        Manager(Link).ArrowJctTag = 4
+        Manager(Link).isLinkValid = True
+        Dim FilePath As String = Path.Combine(mFolder, "thermal link.aro")
+        Assert.That(SaveAs(FilePath).Failure, [Is].Null)
+
+        RunWithDialogs(Sub() FORMMDI.tb_File_new.PerformClick())
+        Assert.That(OpenFile(FilePath).Failure, [Is].Null)
+        Dim Kept = SolutionUtilitiesData.HeatExchangerLinkManager
+        Assert.That(Kept.NumberofLinks, [Is].EqualTo(1))
+        Assert.That(Kept(1).isLinkValid, [Is].True)
+    End Sub
+
 End Class
