@@ -87,9 +87,8 @@ Partial Public Class LibraryBrowser_UC
         Insulation
         Fitting
         Other
-        ' Names the code uses for which no stored value is known: numbered after the last
-        ' member, so they match no value stored or compared elsewhere.
-        Cost = 8
+        ' The content type AddCostLibraryToTree gives the cost header and cost nodes.
+        Cost = -1
     End Enum
 
     Private Enum NodeType
