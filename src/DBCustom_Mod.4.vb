@@ -109,9 +109,9 @@ Partial Module DBCustom_Mod
                             If LineString.Substring(0, 1) = "." Then
                                 LineString = BuildFilePath(LineString, 1, 0)
                             End If
-                            ' IndexOf is case-sensitive here. Any path containing ".mcd" in lower
-                            ' case is read through the encrypted reader.
-                            If Not LineString.IndexOf(".mcd") < 0 Then
+                            ' Any path containing ".mcd", in any letter case, is read through the
+                            ' encrypted reader.
+                            If Not LineString.IndexOf(".mcd", StringComparison.OrdinalIgnoreCase) < 0 Then
                                 IsEncryptFile = True
                             Else
                                 IsEncryptFile = False
