@@ -109,6 +109,29 @@ Public Class ParametricRunTests
         Assert.That(Flows(0) > Flows(1) AndAlso Flows(1) > Flows(2), String.Join(", ", Flows))
     End Sub
 
+    ' The length swept from 500 to 500.6 ft in steps of 0.2 ft runs four cases, the last at the
+    ' stop value.
+    <Test>
+    Public Sub StartIncrementStopStudyRunsItsStopValue()
+        RunOnePipeAirModel("1000")
+        Dim Manager = DefineLengthSweep()
+        With Manager.SelectedStudy.Independents(0).Children(0).Distribution
+            .DistributionType = Parametric.Distribution.Distributions.LinearStartIncrementStop
+            .StartAt = 500
+            .StopAt = 500.6
+            .Increment = 0.2
+        End With
+        Dim ResultsPath = Manager.GetParametricPathForSelectedStudy()
+        If IO.File.Exists(ResultsPath) Then IO.File.Delete(ResultsPath)
+        Dim Log = RunStudy()
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(ProgressLog, Does.StartWith("100%"), ProgressLog)
+        Dim Results = ParametricDataDotNetStandard.Generic.FileIO.ReadObjectFromJsonString(Of ParametricStudyModel)(IO.File.ReadAllText(ResultsPath))
+        Assert.That(Results.RawData.ConvergenceFlag, [Is].EqualTo({True, True, True, True}))
+        Dim Lengths = Results.RawData.IndependentData(0)(0)
+        Assert.That(CDbl(Lengths(Lengths.Count - 1)), [Is].EqualTo(500.6).Within(0.001))
+    End Sub
+
     ' A new study whose independent and dependent name no pipe yet, mode Run, OK in the Analysis
     ' Setup window: the Run command makes the single run, not a parametric one.
     <Test>
