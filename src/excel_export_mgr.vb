@@ -369,7 +369,7 @@ SetupTransMaxMin:
 				Dim ThisInfo As OutputDisplayStruct = GridInfo(i)
 				Dim ColText As Integer = Int32.MinValue
 				If GridInfo(i).TransMaxMinGridCol <> 0 Then
-					Dim Max As Integer = Int32.MinValue
+					Dim Max As Integer = 0
 					Dim j As Integer = i + 1
 					' Scans forward to the next nonzero TransMaxMinGridCol, which is where the
 					' next parameter's block starts. A click belongs to this parameter if it falls
