@@ -531,6 +531,7 @@ Partial Friend Class Output_Form
                 '**** Show user defined data form
                 mouserow = .MouseDownRow
                 mousecol = .MouseDownCol
+                If mouserow < 0 Then Exit Sub
 
 
                 ' A header with no mapped output parameter returns -1 and opens no dialog.
