@@ -39,6 +39,45 @@ Public Class NumbersSeenByUseTests
         Assert.That(Cells, Does.Contain("100").And.Contain("95").And.Contain("90"))
     End Sub
 
+    ' Issue 70 (Output_Mod.7.vb): the absolute flow tolerance chosen in the Tolerance section of
+    ' Analysis > Steady Solution Control, then a model built; Window > Model Data's general list gives
+    ' the mass flow rate tolerance once (the Output window's list is written by the same routine).
+    <Test>
+    Public Sub ModelDataListsTheAbsoluteFlowToleranceOnce()
+        Dim Api = NewAirModel()
+        Dim OldType As Integer = SolutionData.FlowType
+        Dim OldAbs As Single = SolutionData.AbsFlow
+        Dim OldUnits As String = SolutionData.FlowUnits
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_SolutionControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    Dim Header As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.Trim() = "Tolerance")
+                    GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Header, {EventArgs.Empty})
+                    Dim UC As AS_ToleranceUC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_ToleranceUC)().First()
+                    UC.OPT_FlowToleranceType_Absolute.Checked = True
+                    UC.TXT_Flowrate_Tolerance_Absolute.Text = "0.001"
+                    UC.CMB_Flowrate_AbsToleranceUnits.SelectedIndex = UC.CMB_Flowrate_AbsToleranceUnits.FindStringExact("lbm/sec")
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(SolutionData.FlowType, [Is].EqualTo(0))
+            AddAssignedPressure(Api, 1, 100, 200, "100")
+            AddAssignedPressure(Api, 2, 500, 200, "90")
+            AddPipe(Api, 1, 1, 2, "1000")
+            Log = RunWithDialogs(Sub() FORMMDI.tb_Window_ModelData.PerformClick())
+            Assert.That(Log.Failure, [Is].Null)
+            Dim Lines As List(Of String) = FORMInput.LST_GeneralInput.Items.Cast(Of Object)().Select(Function(I) CStr(I)).ToList()
+            Assert.That(Lines.Where(Function(L) L.StartsWith("Mass Flow Rate Tolerance")).Count(), [Is].EqualTo(1), String.Join(" | ", Lines))
+        Finally
+            SolutionData.FlowType = OldType
+            SolutionData.AbsFlow = OldAbs
+            SolutionData.FlowUnits = OldUnits
+            FORMMDI.tb_Window_Workspace.PerformClick()
+        End Try
+    End Sub
+
     ' Issue 45: a pipe alert "velocity at most 50 feet/sec" on P1 (J1 100 psia to J2 90 psia, 1000 ft
     ' of 4 in: 58 to 65 ft/s) is taken at the Design Alert Manager's OK and through a run without a
     ' unit error, and the velocity profile with its Alerts box checked draws the alert at 50.
