@@ -114,4 +114,24 @@ Public Class ValveRunTests
         Assert.That(PipeValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"), [Is].EqualTo(4.48).Within(0.5).Percent)
     End Sub
 
+    ' Issue 70: a round-edged orifice of 2.828 in (half the 4 in pipes' area) and r/D 0.1, J3 90 psia.
+    ' By the round-edged orifice formula, K = (sqrt(x) (1 - f)^0.375 + (1 - f))^2 / f^2 with
+    ' x = 0.03 + 0.47 * 10^(-7.7 r/D) = 0.1098 and f = 0.5: K = 2.284 (at r/D 0 it is the
+    ' square-edged 0.707 (1 - f)^0.375 form).
+    <Test>
+    Public Sub RoundEdgedOrificeTakesItsHandbookK()
+        Api = ModelWithJunction(JunctionTypeEnum.ORIFICE, "90")
+        Dim Log As DialogLog = Nothing
+        Assert.That(EnterJunctionWindow(Of Orifice_Form)(Sub(F)
+                                                             F.CHK_ExitOrifice.Checked = False
+                                                             F.OPT_FlowAreaType_Diameter.Checked = True
+                                                             F.CMB_FlowAreaUnits.RENVEVIAListSetSelectedItem("inches", True)
+                                                             TypeInto(F.TXT_FlowArea, "2.828427")
+                                                             F.OPT_OrificeType_Round.Checked = True
+                                                             TypeInto(F.TXT_R_D, "0.1")
+                                                         End Sub, Log), [Is].True)
+        RunToCompletion("RoundOrificeRun")
+        Assert.That(J2Value(AFTAPIParameters.APIParamJunctionCommonOutput.LossFactorK, ""), [Is].EqualTo(2.284).Within(0.5).Percent)
+    End Sub
+
 End Class
