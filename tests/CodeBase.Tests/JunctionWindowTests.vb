@@ -168,4 +168,41 @@ Public Class JunctionWindowTests
         Assert.That(Profile, [Is].EqualTo(CInt(OpenPctProfileEnum.OpenPctProfileOptionEqualPercentage)))
     End Sub
 
+    ' Issue 70: Add Time Offset on J1's transient table with every row holding a time, and the
+    ' offset window cancelled: the table is left as it was (the times were read one row past the
+    ' grid's end, and a cancelled offset still moved the rows down under a second time-zero row).
+    <Test>
+    Public Sub CancelledTimeOffsetLeavesAFullTableAsItWas()
+        ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        Dim Cancel As Boolean
+        Dim Before As New List(Of String), After As New List(Of String)
+        FORMWorkspace.WorkspaceJctIndex = JctTagRegister.GetObjIndexFromTag(1)
+        Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
+            Function(F As Form)
+                If TypeOf F Is General_Textbox_Form Then
+                    F.DialogResult = DialogResult.Cancel
+                    Return True
+                End If
+                If Not TypeOf F Is AssignedPressure_Form Then Return False
+                Dim P = CType(F, AssignedPressure_Form)
+                Dim Grid = If(P.GRD_TransientData_FirstTransient.Visible, P.GRD_TransientData_FirstTransient, P.GRD_TransientData_SecondTransient)
+                For Row = 1 To Grid.Rows - 1
+                    Grid.TextMatrix(Row, 1) = CStr(Row - 1)
+                    Grid.TextMatrix(Row, 2) = "100"
+                    Grid.TextMatrix(Row, 3) = "70"
+                    Before.Add(Grid.TextMatrix(Row, 1))
+                Next
+                Dim Clicked = GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                AnswerNested(Sub() Clicked.Invoke(P.mEditGrid, {New ToolStripItemClickedEventArgs(P.mAddTime)}))
+                For Row = 1 To Grid.Rows - 1
+                    After.Add(Grid.TextMatrix(Row, 1))
+                Next
+                F.DialogResult = DialogResult.Cancel
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Before, [Is].Not.Empty)
+        Assert.That(After, [Is].EqualTo(Before))
+    End Sub
+
 End Class
