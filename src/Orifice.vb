@@ -432,7 +432,7 @@ Friend Class Orifice
             Case 2 'base area
                 RowOK = CommonControls.AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits), 0, CInt(jctorificelistItems.jctorificelistBaseArea), "", False, "")
             Case 3 'base diameter
-                RowOK = CommonControls.AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits), 0, CInt(jctorificelistItems.jctorificelistBaseArea), "", False, "")
+                RowOK = CommonControls.AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(10, BaseAreaUnits), 0, CInt(jctorificelistItems.jctorificelistBaseArea), "", False, "")
 
             Case 0
                 RowOK = CommonControls.AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, CInt(jctorificelistItems.jctorificelistBaseArea), "", False, "")
@@ -1179,9 +1179,9 @@ Friend Class Orifice
                             Else
                                 FlowArea = NewValue
                             End If
+                        Else
+                            ChangeJctSpecificParams = ChangeObjErrorEnum.chngerrParamValueInvalid
                         End If
-                    Else
-                        ChangeJctSpecificParams = ChangeObjErrorEnum.chngerrParamValueInvalid
                     End If
                 Else
                     'this parameter is not available for this orifice loss type
@@ -1673,11 +1673,15 @@ Friend Class Orifice
                     Case 2
                         ClipSB.Append(vbTab & ToSTR(BaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits).Trim)
                     Case 3
-                        ClipSB.Append(vbTab & ToSTR(BaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits).Trim)
+                        ClipSB.Append(vbTab & ToSTR(BaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(10, BaseAreaUnits).Trim)
                     Case 0 'upstream pipe
                         ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
                     Case 1 'downstream pipe
                         ClipSB.Append(vbTab & "Downstream Pipe" & vbTab)
+                    Case 4 'upstream pipe reduced
+                        ClipSB.Append(vbTab & "Upstream Pipe Reduced" & vbTab)
+                    Case 5 'downstream pipe reduced
+                        ClipSB.Append(vbTab & "Downstream Pipe Reduced" & vbTab)
 
                 End Select
 
@@ -1697,6 +1701,8 @@ Friend Class Orifice
                     ClipSB.Append(vbTab & ConstStr)
 
                 End If
+            Case 114
+                ClipSB.Append(vbTab & JctCostDBDesc)
             Case 115
                 If ExitType = -1 Then ClipSB.Append(vbTab & "Yes") Else ClipSB.Append(vbTab & "No")
 
@@ -1920,7 +1926,7 @@ Friend Class Orifice
                     Case 2
                         Return ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits).Trim
                     Case 3
-                        Return ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits).Trim
+                        Return ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(10, BaseAreaUnits).Trim
                     Case 0 'upstream pipe
                         Return "Upstream Pipe"
                     Case 1 'downstream pipe
@@ -2881,20 +2887,24 @@ Friend Class Orifice
         End If
 
         ' Pipe-based base areas are shown only in the full pop-up.
-        If mvarBaseAreaType >= 2 Or TypeFlag = 2 Then
+        If mvarBaseAreaType = 2 Or mvarBaseAreaType = 3 Or TypeFlag = 2 Then
             OrificeLines = OrificeLines + 1
             OrificeCodeArray(OrificeLines) = jctorificelistItems.jctorificelistBaseArea
             Select Case BaseAreaType
                 Case 2
                     OrificeArray(OrificeLines) = "Base Area= " & ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits)
                 Case 3
-                    OrificeArray(OrificeLines) = "Base Diameter= " & ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits)
+                    OrificeArray(OrificeLines) = "Base Diameter= " & ToSTR(BaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(10, BaseAreaUnits)
 
                 Case 0 'upstream pipe
                     If TypeFlag = 2 Then OrificeArray(OrificeLines) = "Base Area= Upstream Pipe Area"
 
                 Case 1 'downstream pipe
                     If TypeFlag = 2 Then OrificeArray(OrificeLines) = "Base Area= Downstream Pipe Area"
+                Case 4 'upstream pipe reduced
+                    OrificeArray(OrificeLines) = "Base Area= Upstream Pipe Area Reduced"
+                Case 5 'downstream pipe reduced
+                    OrificeArray(OrificeLines) = "Base Area= Downstream Pipe Area Reduced"
             End Select
         End If
 
@@ -3539,7 +3549,7 @@ Friend Class Orifice
         Dim i As Integer
         If EXE_Mode Then On Error Resume Next
 
-        NumItems = 11 'number of new values
+        NumItems = 8 'number of new values
         mvarNumMDParameters = NumBefore + NumItems + NumAfter
         ReDim mvarMDParameters(mvarNumMDParameters)
         For i = 1 To NumBefore
@@ -3732,7 +3742,7 @@ Friend Class Orifice
 
             'Add CdA Multiplier adjustment
 
-            mvarCdAMultiplierValue = GetCdAMultiplierFromDiameter(DiameterFt)
+            mvarCdAMultiplierValue = GetCdAMultiplierFromDiameter(Math.Sqrt(4 * mvarBaseAreaSqFt / JctObj(LocalJctInd).BaseAreaRatio() / PI))
             ' The same rule applies to the CdA multiplier: zero or negative means no adjustment.
             If mvarCdAMultiplierValue <= 0 Then mvarCdAMultiplierValue = 1.0
             'Make sure CdA value has at leat 1 value, Cd*Area if none is given
@@ -3795,7 +3805,7 @@ Friend Class Orifice
                 ' Pipe numbers can be signed, so the absolute value is used to find the pipe.
                 LocalPipeInd = PipeIndexFromTag(TestPipeNum)
                 If LocalPipeInd <> 0 Then
-                    TempArea = PipeObj(LocalPipeInd).Area(diaChangeEnum.diaSolverReduced)
+                    TempArea = PipeObj(LocalPipeInd).Area(If(mvarBaseAreaType = 0, diaChangeEnum.diaSolver, diaChangeEnum.diaSolverReduced))
                 End If
                 'Erase the actual ratio for this condition
                 'since it will not change this will retain it in case the base condition changes
