@@ -18,6 +18,7 @@ Partial Friend Class Orifice_Form
         ' In EXE mode an error inside this handler is skipped and execution continues with the
         ' next statement. Otherwise the error propagates to the caller.
         If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_Cd_Inline.Checked Then Exit Sub
         ' While the form is loading, only the layout is applied. The junction's stored
         ' CurveFitType and the custom list check are left untouched, so opening the form does not
         ' overwrite saved data.
@@ -47,6 +48,7 @@ Partial Friend Class Orifice_Form
 
     Private Sub OPT_Loss_KConstant_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_KConstant.CheckedChanged
         If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_KConstant.Checked Then Exit Sub
         If Not LoadFlag Then
             Junction_Mod.ChkCustomVal(CMB_CustomList)
             FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
@@ -104,6 +106,7 @@ Partial Friend Class Orifice_Form
 
     Private Sub OPT_Loss_ResistanceCurve_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_ResistanceCurve.CheckedChanged
         If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_ResistanceCurve.Checked Then Exit Sub
         If Not LoadFlag Then
             Junction_Mod.ChkCustomVal(CMB_CustomList)
             ' An existing fit type from Polynomial through XYInterpolation is kept. Any other
