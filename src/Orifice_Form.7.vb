@@ -616,6 +616,8 @@ InputError:
     Private Sub OPT_Loss_Cd_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OPT_Loss_Cd.CheckedChanged
         If EXE_Mode Then On Error Resume Next
 
+        If Not OPT_Loss_Cd.Checked Then Exit Sub
+
         If Not LoadFlag Then
             Call ChkCustomVal(CMB_CustomList)
         End If
