@@ -782,7 +782,7 @@ Friend Class AreaChange
                             GetCustomDisplayUnit(1, mvarBaseAreaUnits).Trim())
                     Case BaseAreaTypeEnum.baseareaUserDiameter
                         ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & _
-                            GetCustomDisplayUnit(1, mvarBaseAreaUnits).Trim())
+                            GetCustomDisplayUnit(10, mvarBaseAreaUnits).Trim())
                     Case BaseAreaTypeEnum.baseareaUpstream
                         ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
                     Case BaseAreaTypeEnum.baseareaDownstream
@@ -859,7 +859,7 @@ Friend Class AreaChange
                             GetCustomDisplayUnit(1, mvarBaseAreaUnits).Trim()
                     Case BaseAreaTypeEnum.baseareaUserDiameter
                         GetMDParameterValue = ToSTR(mvarBaseAreaValue) & " " & _
-                            GetCustomDisplayUnit(1, mvarBaseAreaUnits).Trim()
+                            GetCustomDisplayUnit(10, mvarBaseAreaUnits).Trim()
                     Case BaseAreaTypeEnum.baseareaUpstream
                         GetMDParameterValue = "Upstream Pipe"
                     Case BaseAreaTypeEnum.baseareaDownstream
@@ -1156,7 +1156,7 @@ Friend Class AreaChange
             Case BaseAreaTypeEnum.baseareaUserArea
                 Noneedit = AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits), 0, 107, "", False, "")
             Case BaseAreaTypeEnum.baseareaUserDiameter
-                Noneedit = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits), 0, 107, "", False, "")
+                Noneedit = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, mvarBaseAreaUnits), 0, 107, "", False, "")
 
             Case BaseAreaTypeEnum.baseareaUpstream
                 Noneedit = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, 107, "", False, "")
@@ -1328,7 +1328,7 @@ Friend Class AreaChange
 
                 Case BaseAreaTypeEnum.baseareaUserDiameter
                     ReturnString(I) = "Base Diameter= " _
-                    & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits)
+                    & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, mvarBaseAreaUnits)
 
                 Case BaseAreaTypeEnum.baseareaUpstream
                     If TypeFlag = TypePopUpType.datagridType Then
