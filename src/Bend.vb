@@ -683,7 +683,7 @@ Friend Class Bend
             Case BaseTypeUserArea
                 OK = AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UNITS_AREA, mvarBaseAreaUnits), 0, 107, "", False, "")
             Case BaseTypeDiameter
-                OK = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UNITS_AREA, mvarBaseAreaUnits), 0, 107, "", False, "")
+                OK = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, mvarBaseAreaUnits), 0, 107, "", False, "")
             Case BaseTypeSmaller
                 OK = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, 107, "", False, "")
             Case BaseTypeLarger
@@ -1659,7 +1659,7 @@ Friend Class Bend
                     Case BaseTypeUserArea
                         ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(UNITS_AREA, mvarBaseAreaUnits).Trim)
                     Case BaseTypeDiameter
-                        ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(UNITS_AREA, mvarBaseAreaUnits).Trim)
+                        ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(10, mvarBaseAreaUnits).Trim)
                     Case BaseTypeSmaller
                         ' Pipe-based types add an empty units cell after the label.
                         ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
@@ -1848,7 +1848,7 @@ Friend Class Bend
                     Case BaseTypeUserArea
                         GetMDParameterValue = ToSTR(Me.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UNITS_AREA, Me.mvarBaseAreaUnits).Trim
                     Case BaseTypeDiameter
-                        GetMDParameterValue = ToSTR(Me.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UNITS_AREA, Me.mvarBaseAreaUnits).Trim
+                        GetMDParameterValue = ToSTR(Me.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, Me.mvarBaseAreaUnits).Trim
                     Case BaseTypeSmaller
                         GetMDParameterValue = "Upstream Pipe"
                     Case BaseTypeLarger
@@ -2554,7 +2554,7 @@ Friend Class Bend
                         GetCustomDisplayUnit(UNITS_AREA, mvarBaseAreaUnits)
                 Case BaseTypeDiameter
                     PopUpStr(ReturnedLineNumber) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " &
-                        GetCustomDisplayUnit(UNITS_AREA, mvarBaseAreaUnits)
+                        GetCustomDisplayUnit(10, mvarBaseAreaUnits)
                 Case BaseTypeSmaller
                     If TypeFlag = 2 Then PopUpStr(ReturnedLineNumber) = "Base Area= Upstream Pipe Area"             'Base on upstream pipe area
                 Case BaseTypeLarger
