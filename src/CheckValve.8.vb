@@ -527,7 +527,7 @@ Partial Class CheckValve
                 Case BaseAreaTypeEnum.baseareaUserArea
                     JctTypePopUp(Count) = "Base Area= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UnitFamilyEnum.AreaSIPopupFamily, mvarBaseAreaUnits)
                 Case BaseAreaTypeEnum.baseareaUserDiameter
-                    JctTypePopUp(Count) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UnitFamilyEnum.AreaSIPopupFamily, mvarBaseAreaUnits)
+                    JctTypePopUp(Count) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, mvarBaseAreaUnits)
                 Case BaseAreaTypeEnum.baseareaUpstream
                     If TypeFlag = 2 Then
                         JctTypePopUp(Count) = "Base Area= Upstream Pipe Area"
