@@ -375,7 +375,7 @@ Partial Friend Class CheckValve
             Case baseareaEnum.udefBaseAreaEnum
                 bFlag = AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits), 0, GridRows.ggrowCheckValveBaseArea, "")
             Case baseareaEnum.udefBaseDiameterEnum
-                bFlag = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits), 0, GridRows.ggrowCheckValveBaseArea, "")
+                bFlag = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, mvarBaseAreaUnits), 0, GridRows.ggrowCheckValveBaseArea, "")
             Case baseareaEnum.baseUpstreamPipeArea
                 bFlag = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, GridRows.ggrowCheckValveBaseArea, "")
             Case baseareaEnum.baseDownstreamPipeArea
