@@ -408,7 +408,7 @@ Friend Class GeneralComponent
                 RetFlag = AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(UNIT_FAMILY_AREA, mvarBaseAreaUnits), 0, jctgencomplistItems.jctgencomplistBaseArea, "", False, "")
 
             Case 3
-                RetFlag = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(UNIT_FAMILY_AREA, mvarBaseAreaUnits), 0, jctgencomplistItems.jctgencomplistBaseArea, "", False, "")
+                RetFlag = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(10, mvarBaseAreaUnits), 0, jctgencomplistItems.jctgencomplistBaseArea, "", False, "")
 
             Case 0
                 RetFlag = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, jctgencomplistItems.jctgencomplistBaseArea, "", False, "")
@@ -1261,7 +1261,7 @@ Friend Class GeneralComponent
                     Case 2
                         ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(UNIT_FAMILY_AREA, mvarBaseAreaUnits).Trim)
                     Case 3
-                        ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(UNIT_FAMILY_AREA, mvarBaseAreaUnits).Trim)
+                        ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & Units_Mod.GetCustomDisplayUnit(10, mvarBaseAreaUnits).Trim)
                     Case 0
                         ClipSB.Append(vbTab & "Upstream Pipe" & vbTab) ' no extra tab
                     Case 1
@@ -1430,7 +1430,7 @@ Friend Class GeneralComponent
                             Units_Mod.GetCustomDisplayUnit(UNIT_FAMILY_AREA, mvarBaseAreaUnits).Trim
                     Case 3
                         Return ToSTR(mvarBaseAreaValue) & " " &
-                            Units_Mod.GetCustomDisplayUnit(UNIT_FAMILY_AREA, mvarBaseAreaUnits).Trim
+                            Units_Mod.GetCustomDisplayUnit(10, mvarBaseAreaUnits).Trim
                     Case 0
                         Return "Upstream Pipe"
                     Case 1
@@ -2543,7 +2543,7 @@ Friend Class GeneralComponent
                     LocalArray(PopCount) = "Base Area= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UNIT_FAMILY_AREA, mvarBaseAreaUnits)
 
                 Case 3
-                    LocalArray(PopCount) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(UNIT_FAMILY_AREA, mvarBaseAreaUnits)
+                    LocalArray(PopCount) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, mvarBaseAreaUnits)
 
                 Case 0
                     If TypeFlag = 2 Then
