@@ -247,7 +247,7 @@ Partial Friend Class ReliefValve
             Case baseareaTypeConstants.baseareaCustom
                 HasSep = AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits), 0, 110)
             Case baseareaTypeConstants.basediameterCustom
-                HasSep = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits), 0, 110)
+                HasSep = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, BaseAreaUnits), 0, 110)
             Case baseareaTypeConstants.baseareaPipeUpstreamReduced
                 HasSep = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area Reduced", 0, 110)
             Case baseareaTypeConstants.baseareaPipeDownstreamReduced
