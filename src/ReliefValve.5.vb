@@ -200,7 +200,7 @@ Partial Friend Class ReliefValve
                     Case 0 : ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
                     Case 1 : ClipSB.Append(vbTab & "Downstream Pipe" & vbTab)
                     Case 2 : ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(1, BaseAreaUnits).Trim)
-                    Case 3 : ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(1, BaseAreaUnits).Trim)
+                    Case 3 : ClipSB.Append(vbTab & ToSTR(mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(10, BaseAreaUnits).Trim)
                     Case 4 : ClipSB.Append(vbTab & "Upstream Pipe Reduced" & vbTab)
                     Case 5 : ClipSB.Append(vbTab & "Downstream Pipe Reduced" & vbTab)
                 End Select
