@@ -648,7 +648,7 @@ Partial Friend Class ReliefValve
 				Case 2
 					JctPopUpText(NumLines) = "Base Area= " & ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits)
 				Case 3
-					JctPopUpText(NumLines) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits)
+					JctPopUpText(NumLines) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(10, BaseAreaUnits)
 				Case 0
 					If TypeFlag = 2 Then JctPopUpText(NumLines) = "Base Area= Upstream Pipe Area"
 				Case 1
