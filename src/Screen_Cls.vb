@@ -381,7 +381,7 @@ Friend Class Screen_Cls
             Case 2
                 bRetCode = AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits), 0, jctscreenlistItems.jctscreenlistBaseArea, "", False, "")
             Case 3
-                bRetCode = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits), 0, jctscreenlistItems.jctscreenlistBaseArea, "", False, "")
+                bRetCode = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, BaseAreaUnits), 0, jctscreenlistItems.jctscreenlistBaseArea, "", False, "")
             Case 0
                 bRetCode = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, jctscreenlistItems.jctscreenlistBaseArea, "", False, "")
             Case 1
@@ -1651,7 +1651,7 @@ Friend Class Screen_Cls
                         Case 2
                             ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(1, .BaseAreaUnits).Trim)
                         Case 3
-                            ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(1, .BaseAreaUnits).Trim)
+                            ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(10, .BaseAreaUnits).Trim)
                         Case 0
                             ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
                         Case 1
@@ -1864,7 +1864,7 @@ Friend Class Screen_Cls
                     Case 2
                         Return ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits).Trim
                     Case 3
-                        Return ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits).Trim
+                        Return ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, BaseAreaUnits).Trim
                     Case 0
                         Return "Upstream Pipe"
                     Case 1
@@ -2592,7 +2592,7 @@ Friend Class Screen_Cls
                 Case 2
                     PopupString(ItemNumber) = "Base Area= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits)
                 Case 3
-                    PopupString(ItemNumber) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits)
+                    PopupString(ItemNumber) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, BaseAreaUnits)
                 Case 0
                     If TypeFlag = 2 Then
                         PopupString(ItemNumber) = "Base Area= Upstream Pipe Area"
