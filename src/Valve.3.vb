@@ -437,7 +437,7 @@ Partial Friend Class Valve
                     Case 2
                         res = ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits).Trim
                     Case 3
-                        res = ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(1, BaseAreaUnits).Trim
+                        res = ToSTR(mvarBaseAreaValue) & " " & Units_Mod.GetCustomDisplayUnit(10, BaseAreaUnits).Trim
                     Case 0
                         res = "Upstream Pipe"
                     Case 1
