@@ -368,7 +368,7 @@ Partial Friend Class Valve
                     GetCustomDisplayUnit(UnitTypeEnum.iArea, mvarBaseAreaUnits)
                 Case GlobalDeclarations.baseAreaTypeEnum.baseareaUserDiameter
                     ValveItems(ValveCount) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & _
-                    GetCustomDisplayUnit(UnitTypeEnum.iArea, mvarBaseAreaUnits)
+                    GetCustomDisplayUnit(10, mvarBaseAreaUnits)
                 Case GlobalDeclarations.baseAreaTypeEnum.baseareaUpstream
                     If TypeFlag = 2 Then
                         ValveItems(ValveCount) = "Base Area= Upstream Pipe Area"
