@@ -418,7 +418,7 @@ Partial Friend Class Valve
                 " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits), 0, 110, "", False, "")
             Case GlobalDeclarations.BaseAreaEnum.UserSpecifiedDiameter
                 DisableField = AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & _
-                " " & GetCustomDisplayUnit(1, mvarBaseAreaUnits), 0, 110, "", False, "")
+                " " & GetCustomDisplayUnit(10, mvarBaseAreaUnits), 0, 110, "", False, "")
             Case GlobalDeclarations.BaseAreaEnum.UpstreamPipeArea
                 DisableField = AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, 110, "", False, "")
             Case GlobalDeclarations.BaseAreaEnum.DownstreamPipeArea
