@@ -430,7 +430,7 @@ Friend Class Venturi
             Case 2
                 AddFlag = CommonControls.AddCheckBoxGridRow(GEGrid, "Base Area", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits), 0, jctventurilistlistItems.jctventurilistBaseArea, "", False, "")
             Case 3
-                AddFlag = CommonControls.AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits), 0, jctventurilistlistItems.jctventurilistBaseArea, "", False, "")
+                AddFlag = CommonControls.AddCheckBoxGridRow(GEGrid, "Base Diameter", ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, BaseAreaUnits), 0, jctventurilistlistItems.jctventurilistBaseArea, "", False, "")
             Case 0
                 AddFlag = CommonControls.AddCheckBoxGridRow(GEGrid, "Base Area", "Upstream Pipe Area", 0, jctventurilistlistItems.jctventurilistBaseArea, "", False, "")
             Case 1
@@ -1488,7 +1488,7 @@ Friend Class Venturi
                     Case 2 'Base area
                         ClipSB.Append(vbTab & ToSTR(BaseAreaValue) & vbTab & GetCustomDisplayUnit(1, BaseAreaUnits).Trim)
                     Case 3 'Base diameter
-                        ClipSB.Append(vbTab & ToSTR(BaseAreaValue) & vbTab & GetCustomDisplayUnit(1, BaseAreaUnits).Trim)
+                        ClipSB.Append(vbTab & ToSTR(BaseAreaValue) & vbTab & GetCustomDisplayUnit(10, BaseAreaUnits).Trim)
                     Case 0 'Base area = upstream pipe area
                         ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
 
@@ -1692,7 +1692,7 @@ Friend Class Venturi
                     Case 2 'Base area
                         Return ToSTR(BaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits).Trim
                     Case 3 'Base diameter
-                        Return ToSTR(BaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits).Trim
+                        Return ToSTR(BaseAreaValue) & " " & GetCustomDisplayUnit(10, BaseAreaUnits).Trim
                     Case 0 'Base area = upstream pipe area
                         Return "Upstream Pipe"
 
@@ -2546,7 +2546,7 @@ Friend Class Venturi
                 Case 2
                     NewArray(TestCount) = "Base Area= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits)
                 Case 3
-                    NewArray(TestCount) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, BaseAreaUnits)
+                    NewArray(TestCount) = "Base Diameter= " & ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, BaseAreaUnits)
                 Case 0
                     If TypeFlag = 2 Then NewArray(TestCount) = "Base Area= Upstream Pipe Area"
                 Case 1
