@@ -1866,6 +1866,9 @@ Friend Class AssignedPressure
                     ClipSB.Append(vbTab & "None")
                 End If
 
+            Case jctpresknownlistItems.jctpresknownlistCostDBDesc
+                ClipSB.Append(vbTab & JctCostDBDesc)
+
             Case jctpresknownlistItems.jctpresknownlistFillDrainVentable
 
                 If FillingDrainingVentable Then
