@@ -1682,6 +1682,9 @@ Friend Class Screen_Cls
                         Next PointNum
                         ClipSB.Append(vbTab & ConstraintString)
                     End If
+
+                Case jctscreenlistItems.jctscreenlistCostDBDesc
+                    ClipSB.Append(vbTab & .JctCostDBDesc)
             End Select
         End With
 
