@@ -78,6 +78,59 @@ Public Class NumbersSeenByUseTests
         End Try
     End Sub
 
+    ' Bill of Materials in Window > Model Data: pipes without a material are grouped by diameter,
+    ' so a 4 in and a 6 in pipe each give a group of one segment, the last one too.
+    <Test>
+    Public Sub BillOfMaterialsListsEachDiameterGroup()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        AddAssignedPressure(Api, 3, 700, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "1000")
+        Assert.That(Api.AFTAPISetPipeValue(2, AFTAPIParameters.APIParamPipeInput.ID, "6", "inches"), Does.Contain("<error>None</error>"))
+        Dim Items = ShowBillOfMaterials()
+        Assert.That(Items, Has.Some.StartsWith("Diameter: 4 ").And.Some.StartsWith("Diameter: 6 "))
+        Assert.That(Items.Where(Function(I) I = "Number of Pipe Segments= 1").Count(), [Is].EqualTo(2))
+    End Sub
+
+    ' The same two pipes beside an 8 in steel pipe: the steel pipe gets its material group, and the
+    ' 4 in and 6 in pipes still their diameter groups.
+    <Test>
+    Public Sub BillOfMaterialsGroupsByDiameterBesideAPipeWithMaterial()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        AddAssignedPressure(Api, 3, 700, 200, "90")
+        AddAssignedPressure(Api, 4, 1000, 200, "85")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "1000")
+        AddPipe(Api, 3, 3, 4, "1000")
+        For Each Result In {Api.AFTAPISetPipeValue(2, AFTAPIParameters.APIParamPipeInput.ID, "6", "inches"),
+                            Api.AFTAPISetPipeValue(3, AFTAPIParameters.APIParamPipeInput.ID, "8", "inches"),
+                            Api.AFTAPISetPipeValue(3, AFTAPIParameters.APIParamPipeInput.Material, "Steel")}
+            Assert.That(Result, Does.Contain("<error>None</error>"))
+        Next
+        Dim Items = ShowBillOfMaterials()
+        Assert.That(Items, Has.Some.StartsWith("Steel"))
+        Assert.That(Items, Has.Some.StartsWith("Diameter: 4 ").And.Some.StartsWith("Diameter: 6 "))
+        Assert.That(Items.Where(Function(I) I = "Number of Pipe Segments= 1").Count(), [Is].EqualTo(3))
+    End Sub
+
+    ''' <summary>Window > Model Data with the Bill of Materials option of Model Data Control on;
+    ''' the lines of its Bill of Materials list.</summary>
+    Private Shared Function ShowBillOfMaterials() As List(Of String)
+        Dim Saved = MDPref.IncludeBillOfMaterials
+        MDPref.IncludeBillOfMaterials = 1
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Window_ModelData.PerformClick())
+            Assert.That(Log.Failure, [Is].Null)
+            Return FORMInput.LST_BillOfMaterials.Items.Cast(Of Object).Select(Function(I) CStr(I).Trim).ToList()
+        Finally
+            MDPref.IncludeBillOfMaterials = Saved
+        End Try
+    End Function
+
     ' Issue 45: a pipe alert "velocity at most 50 feet/sec" on P1 (J1 100 psia to J2 90 psia, 1000 ft
     ' of 4 in: 58 to 65 ft/s) is taken at the Design Alert Manager's OK and through a run without a
     ' unit error, and the velocity profile with its Alerts box checked draws the alert at 50.
