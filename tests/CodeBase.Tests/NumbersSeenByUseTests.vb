@@ -39,6 +39,98 @@ Public Class NumbersSeenByUseTests
         Assert.That(Cells, Does.Contain("100").And.Contain("95").And.Contain("90"))
     End Sub
 
+    ' Issue 70 (Output_Mod.7.vb): the absolute flow tolerance chosen in the Tolerance section of
+    ' Analysis > Steady Solution Control, then a model built; Window > Model Data's general list gives
+    ' the mass flow rate tolerance once (the Output window's list is written by the same routine).
+    <Test>
+    Public Sub ModelDataListsTheAbsoluteFlowToleranceOnce()
+        Dim Api = NewAirModel()
+        Dim OldType As Integer = SolutionData.FlowType
+        Dim OldAbs As Single = SolutionData.AbsFlow
+        Dim OldUnits As String = SolutionData.FlowUnits
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_SolutionControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    Dim Header As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.Trim() = "Tolerance")
+                    GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Header, {EventArgs.Empty})
+                    Dim UC As AS_ToleranceUC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_ToleranceUC)().First()
+                    UC.OPT_FlowToleranceType_Absolute.Checked = True
+                    UC.TXT_Flowrate_Tolerance_Absolute.Text = "0.001"
+                    UC.CMB_Flowrate_AbsToleranceUnits.SelectedIndex = UC.CMB_Flowrate_AbsToleranceUnits.FindStringExact("lbm/sec")
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(SolutionData.FlowType, [Is].EqualTo(0))
+            AddAssignedPressure(Api, 1, 100, 200, "100")
+            AddAssignedPressure(Api, 2, 500, 200, "90")
+            AddPipe(Api, 1, 1, 2, "1000")
+            Log = RunWithDialogs(Sub() FORMMDI.tb_Window_ModelData.PerformClick())
+            Assert.That(Log.Failure, [Is].Null)
+            Dim Lines As List(Of String) = FORMInput.LST_GeneralInput.Items.Cast(Of Object)().Select(Function(I) CStr(I)).ToList()
+            Assert.That(Lines.Where(Function(L) L.StartsWith("Mass Flow Rate Tolerance")).Count(), [Is].EqualTo(1), String.Join(" | ", Lines))
+        Finally
+            SolutionData.FlowType = OldType
+            SolutionData.AbsFlow = OldAbs
+            SolutionData.FlowUnits = OldUnits
+            FORMMDI.tb_Window_Workspace.PerformClick()
+        End Try
+    End Sub
+
+    ' Bill of Materials in Window > Model Data: pipes without a material are grouped by diameter,
+    ' so a 4 in and a 6 in pipe each give a group of one segment, the last one too.
+    <Test>
+    Public Sub BillOfMaterialsListsEachDiameterGroup()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        AddAssignedPressure(Api, 3, 700, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "1000")
+        Assert.That(Api.AFTAPISetPipeValue(2, AFTAPIParameters.APIParamPipeInput.ID, "6", "inches"), Does.Contain("<error>None</error>"))
+        Dim Items = ShowBillOfMaterials()
+        Assert.That(Items, Has.Some.StartsWith("Diameter: 4 ").And.Some.StartsWith("Diameter: 6 "))
+        Assert.That(Items.Where(Function(I) I = "Number of Pipe Segments= 1").Count(), [Is].EqualTo(2))
+    End Sub
+
+    ' The same two pipes beside an 8 in steel pipe: the steel pipe gets its material group, and the
+    ' 4 in and 6 in pipes still their diameter groups.
+    <Test>
+    Public Sub BillOfMaterialsGroupsByDiameterBesideAPipeWithMaterial()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 400, 200, "95")
+        AddAssignedPressure(Api, 3, 700, 200, "90")
+        AddAssignedPressure(Api, 4, 1000, 200, "85")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "1000")
+        AddPipe(Api, 3, 3, 4, "1000")
+        For Each Result In {Api.AFTAPISetPipeValue(2, AFTAPIParameters.APIParamPipeInput.ID, "6", "inches"),
+                            Api.AFTAPISetPipeValue(3, AFTAPIParameters.APIParamPipeInput.ID, "8", "inches"),
+                            Api.AFTAPISetPipeValue(3, AFTAPIParameters.APIParamPipeInput.Material, "Steel")}
+            Assert.That(Result, Does.Contain("<error>None</error>"))
+        Next
+        Dim Items = ShowBillOfMaterials()
+        Assert.That(Items, Has.Some.StartsWith("Steel"))
+        Assert.That(Items, Has.Some.StartsWith("Diameter: 4 ").And.Some.StartsWith("Diameter: 6 "))
+        Assert.That(Items.Where(Function(I) I = "Number of Pipe Segments= 1").Count(), [Is].EqualTo(3))
+    End Sub
+
+    ''' <summary>Window > Model Data with the Bill of Materials option of Model Data Control on;
+    ''' the lines of its Bill of Materials list.</summary>
+    Private Shared Function ShowBillOfMaterials() As List(Of String)
+        Dim Saved = MDPref.IncludeBillOfMaterials
+        MDPref.IncludeBillOfMaterials = 1
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Window_ModelData.PerformClick())
+            Assert.That(Log.Failure, [Is].Null)
+            Return FORMInput.LST_BillOfMaterials.Items.Cast(Of Object).Select(Function(I) CStr(I).Trim).ToList()
+        Finally
+            MDPref.IncludeBillOfMaterials = Saved
+        End Try
+    End Function
+
     ' Issue 45: a pipe alert "velocity at most 50 feet/sec" on P1 (J1 100 psia to J2 90 psia, 1000 ft
     ' of 4 in: 58 to 65 ft/s) is taken at the Design Alert Manager's OK and through a run without a
     ' unit error, and the velocity profile with its Alerts box checked draws the alert at 50.

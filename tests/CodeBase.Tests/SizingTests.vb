@@ -94,7 +94,7 @@ Public Class SizingTests
     ' shipped steel, 4 in Sch 40; pipe weight; P1 sized from a candidate set of the steel's Sch 40
     ' sizes; a design requirement on P1, mass flow at least Flow lbm/s; continuous or discrete
     ' sizing), then Analysis > Run; returns the run's log.
-    Private Function SizeP1ForAFlowOf(ByVal Flow As Integer, ByVal Discrete As Boolean) As DialogLog
+    Private Function SizeP1ForAFlowOf(ByVal Flow As Integer, ByVal Discrete As Boolean, Optional ByVal BeforeRun As Action = Nothing) As DialogLog
         Dim Api = NewAirModel()
         AddAssignedPressure(Api, 1, 100, 200, "100")
         AddAssignedPressure(Api, 2, 500, 200, "90")
@@ -196,6 +196,7 @@ Public Class SizingTests
             Assert.That({.NumConstraintParams, .ConstraintValue(1), .ConstraintUnits(1)}, [Is].EqualTo({1, Flow, "lbm/sec"}))
         End With
 
+        If BeforeRun IsNot Nothing Then BeforeRun()
         LastProgress = Nothing
         Dim ModelPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "Sizing" & Guid.NewGuid().ToString("N") & ".aro")
         Return RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
@@ -229,6 +230,109 @@ Public Class SizingTests
         Assert.That(PipeObj(1).SolverSize & " " & PipeObj(1).SolverMaterialType, [Is].EqualTo("4 inch Sch 40"))
         Assert.That(OutputValue(New AFTAPI.AFTAPIService().AFTAPIGetPipeOutputValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec")), [Is].EqualTo(2.629).Within(0.5).Percent)
         NewModelClearingOutput()
+    End Sub
+
+    ' Issue 70 (Optimization_Mod.28.vb): P1 and P2 moved into a new common size group on the
+    ' Size/Cost Assignments page are linked (one the group's basis, the other to it); the sizing
+    ' window's Undo takes both out of the group again and leaves neither linked.
+    <Test>
+    Public Sub UndoingAMoveIntoACommonSizeGroupUnlinksThePipes()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddAssignedPressure(Api, 3, 900, 200, "80")
+        AddPipe(Api, 1, 1, 2, "1000")
+        AddPipe(Api, 2, 2, 3, "1000")
+        Dim Assignments As SizingCostAssignments_UC = Nothing
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_Sizing.PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                                     CType(ShownPage(), SizingObjective_UC).OPT_Size.PerformClick()
+                                     CType(ShownPage(), SizingObjective_UC).OPT_Obj_PipeWeight.PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelSizeCostAssignments)
+                                     Assignments = CType(ShownPage(), SizingCostAssignments_UC)
+                                     Assignments.BTN_Select_All.PerformClick()
+                                     CType(Assignments.Controls.Find("BTN_AlwaysInclude", True)(0), Button).PerformClick()
+                                 End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Log = RunWithDialogs(Sub() Assignments.BTN_NewGroup.PerformClick(),
+            Function(F)
+                If Not TypeOf F Is General_Textbox_Form Then Return False
+                CType(F, General_Textbox_Form).TXT_Name.Text = "CSG70"
+                CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        ' Move Selected, then the group's entry in its menu.
+        Log = RunWithDialogs(Sub()
+                                 Assignments.BTN_Select_All.PerformClick()
+                                 GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Assignments.BTN_MoveSelected, {EventArgs.Empty})
+                                 GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Assignments.mGroupNameList,
+                                     {New ToolStripItemClickedEventArgs(Assignments.mGroupNameList.Items.Cast(Of ToolStripItem).Single(Function(I) I.Text = "CSG70"))})
+                                 Assignments.mGroupNameList.Close()
+                             End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Dim Group As Integer = ComponentData.WkspGroups.GetGroupNameIndex("CSG70", Group_Cls.grouptypeEnum.grouptypeCommonSize)
+        Assert.That(ComponentData.WkspGroups.Group(Group).NumPipes, [Is].EqualTo(2))
+        Assert.That({PipeObj(1).LinkData, PipeObj(2).LinkData}, [Is].EqualTo({-1, PipeObj(1).Number}))
+
+        ' The sizing window's Undo, then back to the first step, where the window opens again
+        ' for later tests.
+        Log = RunWithDialogs(Sub()
+                                 FORMSizingPanel.BTN_Undo.PerformClick()
+                                 ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                             End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(ComponentData.WkspGroups.Group(Group).NumPipes, [Is].EqualTo(0))
+        Assert.That({PipeObj(1).LinkData, PipeObj(2).LinkData}, [Is].EqualTo({0, 0}))
+        NewModelClearingOutput()
+    End Sub
+
+    ' Issue 70 (Optimization_Mod.15.vb): continuous sizing takes its design variable scaling from
+    ' its own controls. Goal seek's Desired Design Variable Scaled Values set to 1 in Analysis
+    ' Setup, then goal seek ignored: sizing P1, its own setting at 0 as a new model has it (0 or
+    ' less: no scaling), runs with the solver's scaling off (IPRM(2) = -1 among the parameters
+    ' it used).
+    <Test>
+    Public Sub ContinuousSizingTakesItsOwnDesignVariableScaling()
+        Dim OldGSC As Boolean = GSCEnabled
+        Dim OldScale As Double? = Nothing
+        Try
+            Dim Log = SizeP1ForAFlowOf(3, False,
+                Sub()
+                    OldScale = GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal
+                    GSCEnabled = True
+                    Try
+                        Dim SetupLog = RunWithDialogs(Sub() FORMMenus.tb_Analysis_GSC_USE.PerformClick())
+                        Assert.That(SetupLog.Failure, [Is].Null)
+                        SetupLog = RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
+                            Function(F As Form)
+                                If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                                For Each Title In {"Goal Seek and Control", "Numerical Controls"}
+                                    Dim Label As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith(Title))
+                                    GetType(Label).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Label, {EventArgs.Empty})
+                                Next
+                                F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_GSCNumericalCtrlsUC)().First().TXT_DVScaledValue.Text = "1"
+                                CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                                Return True
+                            End Function)
+                        Assert.That(SetupLog.Failure, [Is].Null)
+                        SetupLog = RunWithDialogs(Sub() FORMMenus.tb_Analysis_GSC_Ignore.PerformClick())
+                        Assert.That(SetupLog.Failure, [Is].Null)
+                    Finally
+                        GSCEnabled = OldGSC
+                    End Try
+                    Assert.That(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal, [Is].EqualTo(1))
+                    Assert.That(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal, [Is].EqualTo(0))
+                End Sub)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(LastProgress, Does.StartWith("Solution Progress - Continuous Sizing Complete: "))
+            Assert.That(IPRMSaveContinuous(2), [Is].EqualTo(-1))
+            NewModelClearingOutput()
+        Finally
+            ' Later tests find goal seek's scaling as it was.
+            If OldScale.HasValue Then GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal = OldScale.Value
+        End Try
     End Sub
 
 End Class
