@@ -475,8 +475,10 @@ End Enum
 ''' <summary>Used in HeatExchanger.11.vb, Pump.21.vb.</summary>
 Public Enum ReturnCodeEnum
     rcFalse
-    PropDefNotOK
-    PropDefOK
+    ' A property's defined status, as the property list reads it (JunctionCommon.12.vb: 0 undefined,
+    ' 1 defined) and Pump.19.vb writes it.
+    PropDefNotOK = 0
+    PropDefOK = 1
 End Enum
 
 ''' <summary>Used in DesignRequirementMgr.vb.</summary>
@@ -6057,7 +6059,9 @@ End Enum
 
 ''' <summary>Used in Orifice_Form.6.vb.</summary>
 Public Enum ExitTypeEnum
-    pressureExit
+    ' Orifice.ExitType: -1 for an exit orifice and 0 in line, as Orifice_Form.7.vb:160/181 store it
+    ' and Orifice.vb and SOLVMOD2.20.vb compare it.
+    pressureExit = -1
 End Enum
 
 ''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more. Each member's name ends in its number.</summary>

@@ -123,7 +123,6 @@ Public Class ValveRunTests
         Api = ModelWithJunction(JunctionTypeEnum.ORIFICE, "90")
         Dim Log As DialogLog = Nothing
         Assert.That(EnterJunctionWindow(Of Orifice_Form)(Sub(F)
-                                                             F.CHK_ExitOrifice.Checked = False
                                                              F.OPT_FlowAreaType_Diameter.Checked = True
                                                              F.CMB_FlowAreaUnits.RENVEVIAListSetSelectedItem("inches", True)
                                                              TypeInto(F.TXT_FlowArea, "2.828427")
