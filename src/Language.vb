@@ -790,7 +790,6 @@ Friend Class Language
         ' language.
         If OutputLanguage = LanguageNames.UserSpecified Then
             'first open the Dat file to read the user language table
-            LanguageFileFullContents.Clear()
             OpenLangFile(DatFileError)
             ' OpenLangFile leaves DatFileError non-empty unless it read at least one line.
             If Not String.IsNullOrEmpty(DatFileError) Then
@@ -1063,6 +1062,8 @@ Friend Class Language
     ''' <param name="ErrLocation">The location string in case of error</param>
     Private Sub OpenLangFile(ByRef ErrLocation As String)
 
+        ' The lines of a previously read language are cleared first.
+        LanguageFileFullContents.Clear()
         ' A non-empty ErrLocation tells the caller the file was not read. It is cleared only once
         ' at least one line has been read.
         ErrLocation = "Opening user language file"
@@ -1078,7 +1079,7 @@ Friend Class Language
         Buffer = BuildFilePath(Buffer, 1, 0)
         If FileExists(Buffer) Then
             Try
-                ' Lines are appended to whatever LanguageFileFullContents already holds.
+                ' The list was cleared on entry, so it holds only this file's lines.
                 ' ReadAllLines detects the encoding from a byte order mark and otherwise reads
                 ' UTF-8.
                 Dim ListFileText() As String = System.IO.File.ReadAllLines(Buffer)
@@ -1393,8 +1394,6 @@ Friend Class Language
         ' The setter also records the previous language, as SetPreviousLanguage is normally True.
         OutputLanguage = Language
         Dim DatFileError As String = ""
-        ' OpenLangFile appends, so the lines from the previous language must be cleared first.
-        LanguageFileFullContents.Clear()
 
         'first open the Dat file to read the language table
         OpenLangFile(DatFileError)
