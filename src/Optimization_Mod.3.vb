@@ -224,7 +224,6 @@ Partial Module Optimization_Mod
 
         Dim TempPipeIndex As Integer
 
-        If NumBasisPipeFound < 0 Then ReDim PipeTagArray(MaxPipeIndex)
         If EXE_Mode Then On Error Resume Next
 
         ' A negative count asks for a fresh search. Zero or more means a reset run, and the
@@ -232,6 +231,7 @@ Partial Module Optimization_Mod
         If NumBasisPipeFound < 0 Then
             NumBasisPipeFound = 0
             ReDim BasisPipeIndexes(MaxPipeIndex)
+            ReDim PipeTagArray(MaxPipeIndex)
             For TempPipeIndex = 1 To MaxPipeIndex
                 ' A negative LinkData marks a basis pipe.
                 If PipeObj(TempPipeIndex).LinkData < 0 Then
