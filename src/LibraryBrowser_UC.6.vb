@@ -222,8 +222,7 @@ Partial Public Class LibraryBrowser_UC
         CheckBoxRenderer.DrawCheckBox(CheckGraphics(2), New Point(0, 0), CheckBoxState.MixedNormal)
         CheckBoxRenderer.DrawCheckBox(CheckGraphics(3), New Point(0, 0), CheckBoxState.CheckedDisabled)
 
-        Dim CheckBrush As SolidBrush = New SolidBrush(Color.FromArgb(109, 109, 109))
-        Dim CustomCheck As Pen = New Pen(CheckBrush)
+        Dim CustomCheck As Pen = New Pen(Color.FromArgb(109, 109, 109))
         ' A 1-on, 1-off dash drawn along y = 8 makes a dotted horizontal line across the middle of
         ' the 16-pixel image.
         CustomCheck.DashPattern = New Single() {1.0F, 1.0F}
@@ -232,7 +231,6 @@ Partial Public Class LibraryBrowser_UC
         CheckGraphics(4).DrawLine(CustomCheck, New Point(0, 8), New Point(16, 8))
 
         CustomCheck.Dispose()
-        CheckBrush.Dispose()
         For Each CheckGraphic As System.Drawing.Graphics In CheckGraphics
             CheckGraphic.Dispose()
         Next
