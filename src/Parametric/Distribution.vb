@@ -56,15 +56,10 @@ Public Class Distribution
                 For i = 0 To Count - 1
                     newValues.Add(StartAt + (i * increment))
                 Next
-            Case Distribution.Distributions.LinearStartIncrementCount
-                ' StopAt is ignored here. For example, Start 1, Increment 2, Count 4 gives 1, 3,
-                ' 5, 7.
-                For i = 0 To Count - 1
-                    newValues.Add(StartAt + (i * Increment))
-                Next
-            Case Distribution.Distributions.LinearStartIncrementStop
-                ' IsDefined requires the increment's sign to point toward StopAt, so
-                ' ActualEvalCount gives the number of steps. For example, Start 10, Stop 4,
+            Case Distribution.Distributions.LinearStartIncrementCount, Distribution.Distributions.LinearStartIncrementStop
+                ' ActualEvalCount is Count when StopAt is ignored: Start 1, Increment 2, Count 4
+                ' gives 1, 3, 5, 7. With a stop, IsDefined requires the increment's sign to point
+                ' toward StopAt, so ActualEvalCount gives the number of steps: Start 10, Stop 4,
                 ' Increment -2 gives 10, 8, 6, 4.
                 For i = 0 To ActualEvalCount - 1
                     newValues.Add(StartAt + (i * Increment))
