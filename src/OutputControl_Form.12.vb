@@ -536,20 +536,16 @@ BTN_MoveParameter_Down.Click
         If tempFileVersion = 0 Then
             Cursor.Current = System.Windows.Forms.Cursors.Default
             Call ShowMessage("Cannot open old format output preferences", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
-            FileClose(InFile)
             Exit Sub
         End If
 
         Dim DefaultCurrentUnit As Integer = 0
         Dim ReadMessage As String
         Call BuildOutputData(-1, OutputData, ReadMessage)
-        Catch
+        Finally
+            'close the input file
             FileClose(InFile)
-            Throw
         End Try
-
-        'close the input file
-        FileClose(InFile)
 
         'transfer the default output text data to the data structure
         OutputData.Title = RecallTitleString
