@@ -1144,11 +1144,10 @@ Class PCFObjects
                 End If
             Loop
 
+            Me.Add(O)
             If TempPipeList.Count = 0 Then
                 EndJunction = True
-                Me.Add(O)
             Else
-                Me.Add(O)
                 O = TempPipeList(0)
                 TempPipeList.RemoveAt(0)
             End If
