@@ -291,9 +291,9 @@ Partial Friend Class TransferEPA_Form
                     ElseIf Junction.JctType = 10 Then
                         AddUpstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
-                        pipeID = Math.Round(PipeObj(Junction.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(Junction.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
-                        ' As for plain pipes above, only absolute roughness carries length units.
                         Dim UpP As Pipe_Cls = PipeObj(Junction.GetUpstreamPipeIndex(False))
+                        pipeID = Math.Round(UpP.ID * Convert_To_Feet(UpP.IDUnits) * 12, 2)
+                        ' As for plain pipes above, only absolute roughness carries length units.
                         If UpP.RoughnessType = 0 Then
                             pipeRoughness = Math.Round(UpP.Roughness * Convert_To_Feet(UpP.RoughnessUnits), 4)
                         Else
