@@ -19,8 +19,9 @@ Partial Module Graphics
         ' Each byte is clamped at zero rather than wrapping. With 50, a byte of 120 becomes 70 and
         ' 30 becomes 0. DarkenAmount must not be negative, or a byte can pass 255 and fail on
         ' narrowing.
+        Dim SkipAlphaBytes As Boolean = (Image.PixelFormat = Imaging.PixelFormat.Format32bppArgb OrElse Image.PixelFormat = Imaging.PixelFormat.Format32bppPArgb)
         For count As Integer = 0 To rgbValues.Length - 1
-            If (Image.PixelFormat = Imaging.PixelFormat.Format32bppArgb OrElse Image.PixelFormat = Imaging.PixelFormat.Format32bppPArgb) AndAlso count Mod 4 = 3 Then Continue For
+            If SkipAlphaBytes AndAlso count Mod 4 = 3 Then Continue For
             If rgbValues(count) >= DarkenAmount Then
                 rgbValues(count) -= DarkenAmount
             Else
