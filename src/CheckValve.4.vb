@@ -171,16 +171,10 @@ Partial Friend Class CheckValve
                         If CurveFitType = 1 Or CurveFitType = -2 Then 'equation or standard
                             'Show curve fit equation constants
                             For ConstraintNum = 0 To 4
-                                ' Indexes 0 through NumCurveFitConsts - 1 are read, up to 4 at
-                                ' most. For example, NumCurveFitConsts = 2 shows constants 0 and 1
-                                ' and pads the last three cells with 0.
-                                If ConstraintNum < NumCurveFitConsts Then
-                                    ClipSB.Append(vbTab & ToSTR(mvarCurveFitConstant(ConstraintNum)))
-                                Else
-                                    'Constant is not a valid constant -- pad with 0's in grid to
-                                    'completely hide constant
-                                    ClipSB.Append(vbTab & ToSTR(0))
-                                End If
+                                ' CurveFitConstant gives 0 from NumCurveFitConsts on. For example,
+                                ' NumCurveFitConsts = 2 shows constants 0 and 1 and pads the last
+                                ' three cells with 0.
+                                ClipSB.Append(vbTab & ToSTR(CurveFitConstant(ConstraintNum)))
                             Next
                         ElseIf CurveFitType = 2 Then 'table
                             For ConstraintNum = 0 To 4

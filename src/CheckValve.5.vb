@@ -119,7 +119,7 @@ Partial Class CheckValve
                     ' gives "c0, c1, 0, 0, 0".
                     For Ndx As Integer = 0 To 4
                         If Ndx <> 0 Then strCoefs &= ", "
-                        If Ndx < NumCurveFitConsts Then strCoefs &= ToSTR(mvarCurveFitConstant(Ndx)) Else strCoefs &= "0"
+                        strCoefs &= ToSTR(CurveFitConstant(Ndx))
                     Next Ndx
 
                     Dim rdsTemp As RawDataSet = RawDataManager(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
