@@ -208,8 +208,8 @@ Partial Class EPANetFile
                                 Else
                                     jctname = "Junction " & lineItems(0)
                                 End If
-                                'tests for an alpha character in the initial character
-                                If HasAlphaCharacters(lineItems(0)) Then
+                                'an alpha ID, or a numeric ID of 100000 or more (OrElse keeps CDouble off alpha IDs)
+                                If HasAlphaCharacters(lineItems(0)) OrElse CDouble(lineItems(0)) >= 100000 Then
                                     'this junction needs to be converted to numeric format
 
                                     m = jctList(lineItems(0))
@@ -219,19 +219,11 @@ Partial Class EPANetFile
                                     ' first pass ran the same test on the same line.
                                     EPAInfo.AddJct(jctname, m, CDbl(lineItems(1)), CDbl(If(lineItems(2).StartsWith(";"), 0.0, lineItems(2))), 0, lineItems(0))
                                 Else
-                                    If CDouble(lineItems(0)) >= 100000 Then
-                                        'this junction needs to be converted to numeric format
-
-                                        m = jctList(lineItems(0))
-                                        EPAInfo.AddJct(jctname, m, CDbl(lineItems(1)), CDbl(If(lineItems(2).StartsWith(";"), 0.0, lineItems(2))), 0,
-                                                       lineItems(0))
-                                    Else
-                                        ' IDs below 100000 are used directly as the internal
-                                        ' number. Converting with CDouble first lets a value such
-                                        ' as "12.0" convert.
-                                        EPAInfo.AddJct(jctname, CInt(CDouble(lineItems(0))), CDbl(lineItems(1)), CDbl(If(lineItems(2).StartsWith(";"), 0.0, lineItems(2))), 0,
-                                                       lineItems(0))
-                                    End If
+                                    ' IDs below 100000 are used directly as the internal
+                                    ' number. Converting with CDouble first lets a value such
+                                    ' as "12.0" convert.
+                                    EPAInfo.AddJct(jctname, CInt(CDouble(lineItems(0))), CDbl(lineItems(1)), CDbl(If(lineItems(2).StartsWith(";"), 0.0, lineItems(2))), 0,
+                                                   lineItems(0))
                                 End If
 
                             End If
