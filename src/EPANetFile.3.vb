@@ -261,14 +261,14 @@ Partial Class EPANetFile
 
                     ElseIf junc.JctType = 10 Then
                         AddUpstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
-                        Pipe_Dia_in = Round(PipeObj(junc.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(junc.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
                         Dim UpP As Pipe_Cls = PipeObj(junc.GetUpstreamPipeIndex(False))
+                        Pipe_Dia_in = Round(UpP.ID * Convert_To_Feet(UpP.IDUnits) * 12, 2)
                         If UpP.RoughnessType = pipeFrictionType.AbsoluteSetting Then 'If roughness type is absolute
                             Pipe_Rough = Round(UpP.Roughness * Convert_To_Feet(UpP.RoughnessUnits), 4)
                         Else
                             Pipe_Rough = UpP.Roughness
                         End If
-                        Pipe_Loss = PipeObj(junc.GetUpstreamPipeIndex(False)).Losses 'Localized losses
+                        Pipe_Loss = UpP.Losses 'Localized losses
                         If JctObj(PipeObj(junc.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then ' If there is a downstream bookend
                             ' A check valve becomes a 1 ft pipe with status CV, using the
                             ' upstream pipe's diameter, roughness and losses.
