@@ -560,7 +560,7 @@ Partial Friend Class ExcelExportManager
                                 'Retrieve the text
                                 StringValue = Common_Mod.GetSpecialOutputText(ValueArray(CInt(RowCount)))
 
-                            ElseIf nrSegments <> -2 And nrSegments <> -1 Then
+                            Else
                                 StringValue = ""
                             End If
                         End If
