@@ -564,7 +564,7 @@ Partial Friend Class MDI_Form
         DistributorLink = Get_DistributorText()
         If DistributorLink.Length > 0 Then
             DistributorRtn = True
-            If (DistributorLink.Length >= 7 AndAlso DistributorLink.Substring(0, 7) = "http://") OrElse (DistributorLink.Length >= 8 AndAlso DistributorLink.Substring(0, 8) = "https://") Then
+            If Strings.Left(DistributorLink, 7) = "http://" OrElse Strings.Left(DistributorLink, 8) = "https://" Then
                 Website = GetStringBeforeDelimiter(DistributorLink, 0)
             End If
         End If
