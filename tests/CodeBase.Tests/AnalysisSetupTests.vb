@@ -80,12 +80,6 @@ Public Class AnalysisSetupTests
         End Try
     End Sub
 
-    ' Shows a section of the open Analysis Setup window by a click on its header.
-    Private Shared Sub ClickSection(ByVal F As Form, ByVal Header As String)
-        Dim L As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(X) X.Text.Trim() = Header)
-        GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(L, {EventArgs.Empty})
-    End Sub
-
     ' A click on the section already shown leaves the status refresh running.
     <Test>
     Public Sub StatusRefreshRunsAfterClickOnShownSection()

@@ -37,23 +37,6 @@ Public Class GoalSeekTests
         RemoveHandler Application.ThreadException, OnError
     End Sub
 
-    ' Analysis > Analysis Setup, the section whose header reads Header, the job done in its panel,
-    ' then OK.
-    Private Shared Function InSection(Of T As UserControl)(ByVal Header As String, ByVal Job As Action(Of T)) As DialogLog
-        Return RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
-            Function(F As Form)
-                If Not TypeOf F Is AnalysisSetup_Form Then Return False
-                ' The Goal Seek and Control group opens, then its section.
-                For Each Title In {"Goal Seek and Control", Header}
-                    Dim Label As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith(Title))
-                    GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Label, {EventArgs.Empty})
-                Next
-                Job(F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of T)().First())
-                CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
-                Return True
-            End Function)
-    End Function
-
     ' Issue 47 (3): a new variable on the assigned-pressure junction J1 reads its pressure, and its
     ' parameter list offers pressure and temperature.
     <Test>

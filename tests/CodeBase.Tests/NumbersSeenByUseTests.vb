@@ -52,8 +52,7 @@ Public Class NumbersSeenByUseTests
             Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_SolutionControl.PerformClick(),
                 Function(F As Form)
                     If Not TypeOf F Is AnalysisSetup_Form Then Return False
-                    Dim Header As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.Trim() = "Tolerance")
-                    GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Header, {EventArgs.Empty})
+                    ClickSection(F, "Tolerance")
                     Dim UC As AS_ToleranceUC = F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_ToleranceUC)().First()
                     UC.OPT_FlowToleranceType_Absolute.Checked = True
                     UC.TXT_Flowrate_Tolerance_Absolute.Text = "0.001"

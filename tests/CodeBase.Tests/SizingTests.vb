@@ -305,17 +305,7 @@ Public Class SizingTests
                     Try
                         Dim SetupLog = RunWithDialogs(Sub() FORMMenus.tb_Analysis_GSC_USE.PerformClick())
                         Assert.That(SetupLog.Failure, [Is].Null)
-                        SetupLog = RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
-                            Function(F As Form)
-                                If Not TypeOf F Is AnalysisSetup_Form Then Return False
-                                For Each Title In {"Goal Seek and Control", "Numerical Controls"}
-                                    Dim Label As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith(Title))
-                                    GetType(Label).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Label, {EventArgs.Empty})
-                                Next
-                                F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of AS_GSCNumericalCtrlsUC)().First().TXT_DVScaledValue.Text = "1"
-                                CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
-                                Return True
-                            End Function)
+                        SetupLog = InSection(Of AS_GSCNumericalCtrlsUC)("Numerical Controls", Sub(UC) UC.TXT_DVScaledValue.Text = "1")
                         Assert.That(SetupLog.Failure, [Is].Null)
                         SetupLog = RunWithDialogs(Sub() FORMMenus.tb_Analysis_GSC_Ignore.PerformClick())
                         Assert.That(SetupLog.Failure, [Is].Null)

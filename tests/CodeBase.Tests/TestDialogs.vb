@@ -104,4 +104,27 @@ Friend Module TestDialogs
         GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Flags).Invoke(Dialog, {Nothing, EventArgs.Empty})
     End Sub
 
+    ' Analysis > Analysis Setup, the section whose header reads Header, the job done in its panel,
+    ' then OK.
+    Friend Function InSection(Of T As UserControl)(ByVal Header As String, ByVal Job As Action(Of T)) As DialogLog
+        Return RunWithDialogs(Sub() FORMMDI.tb_Analysis_AnalysisSetup.PerformClick(),
+            Function(F As Form)
+                If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                ' The Goal Seek and Control group opens, then its section.
+                For Each Title In {"Goal Seek and Control", Header}
+                    Dim Label As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.EndsWith(Title))
+                    GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Label, {EventArgs.Empty})
+                Next
+                Job(F.Controls.Find("PNL_SectionUCSpace", True)(0).Controls.OfType(Of T)().First())
+                CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                Return True
+            End Function)
+    End Function
+
+    ' Shows a section of the open Analysis Setup window by a click on its header.
+    Friend Sub ClickSection(ByVal F As Form, ByVal Header As String)
+        Dim L As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(X) X.Text.Trim() = Header)
+        GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(L, {EventArgs.Empty})
+    End Sub
+
 End Module
