@@ -31,15 +31,6 @@ Public Class BatchRunTests
         Return ModelPath
     End Function
 
-    ''' <summary>Answers a file window with a path.</summary>
-    Private Shared Function AnswerFile(ByVal FilePath As String) As Func(Of Form, Boolean)
-        Return Function(F As Form) As Boolean
-                   If F.GetType().Name <> "DialogForm" Then Return False
-                   AnswerFileDialog(F, FilePath)
-                   Return True
-               End Function
-    End Function
-
     <TearDown>
     Public Sub NewModelRemovingFiles()
         NewModelClearingOutput()

@@ -74,22 +74,12 @@ Public Class ModelFileTests
 
     ' Saves the model through File > Save As, answering the save window with FilePath.
     Private Shared Function SaveAs(ByVal FilePath As String) As DialogLog
-        Return RunWithDialogs(Sub() FORMMDI.tb_File_saveas.PerformClick(),
-                              Function(F As Form)
-                                  If F.GetType().Name <> "DialogForm" Then Return False
-                                  AnswerFileDialog(F, FilePath)
-                                  Return True
-                              End Function)
+        Return RunWithDialogs(Sub() FORMMDI.tb_File_saveas.PerformClick(), AnswerFile(FilePath))
     End Function
 
     ' Opens FilePath through File > Open, answering the open window with it.
     Private Shared Function OpenFile(ByVal FilePath As String) As DialogLog
-        Return RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(),
-                              Function(F As Form)
-                                  If F.GetType().Name <> "DialogForm" Then Return False
-                                  AnswerFileDialog(F, FilePath)
-                                  Return True
-                              End Function)
+        Return RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(), AnswerFile(FilePath))
     End Function
 
     ' Issue 21: Save As → New → Open through the menu items brings the same model back, and the

@@ -127,4 +127,13 @@ Friend Module TestDialogs
         GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(L, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Answers a file window with a path.</summary>
+    Friend Function AnswerFile(ByVal FilePath As String) As Func(Of Form, Boolean)
+        Return Function(F As Form) As Boolean
+                   If F.GetType().Name <> "DialogForm" Then Return False
+                   AnswerFileDialog(F, FilePath)
+                   Return True
+               End Function
+    End Function
+
 End Module
