@@ -165,6 +165,14 @@ Friend Class GuideLevel_UC
         lblCaption.Visible = False
 
     End Sub
+    ' A new caption font is made only when the item's is not already regular GuideCaptionFontSize
+    ' points.
+    Private Sub SetCaptionFont(ByVal gitem As GuideItem_UC)
+        Dim f As Font = gitem.lblCaption.Font
+        If f.Size <> GuideCaptionFontSize OrElse f.Style <> FontStyle.Regular OrElse f.Unit <> GraphicsUnit.Point Then
+            gitem.lblCaption.Font = New Font(f.FontFamily.Name, GuideCaptionFontSize)
+        End If
+    End Sub
     Friend Sub ShowPathStart(ByVal Paths() As Integer)
         Dim MaxHeight As Integer = 0
         Dim ItemHeight As Integer = 0
@@ -173,9 +181,7 @@ Friend Class GuideLevel_UC
         ' First pass finds the tallest caption among the items on the path. The second pass gives
         ' every item that height so the captions line up. If nothing matches, the height is 0.
         For Each gitem As GuideItem_UC In GuideItems
-            If gitem.lblCaption.Font.Size <> GuideCaptionFontSize OrElse gitem.lblCaption.Font.Style <> FontStyle.Regular OrElse gitem.lblCaption.Font.Unit <> GraphicsUnit.Point Then
-                gitem.lblCaption.Font = New Font(gitem.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
-            End If
+            SetCaptionFont(gitem)
             If ArrayContains(Paths, gitem.GuidePath) Then
                 gitem.Visible = True
                 If DockPanelsRight Then
@@ -244,9 +250,7 @@ Friend Class GuideLevel_UC
                 DirectCast(gitem.Parent.Parent, GuideLevel_UC).lblCaption.Text = item.GuideLevelCaption
             End If
 
-            If gitem.lblCaption.Font.Size <> GuideCaptionFontSize OrElse gitem.lblCaption.Font.Style <> FontStyle.Regular OrElse gitem.lblCaption.Font.Unit <> GraphicsUnit.Point Then
-                gitem.lblCaption.Font = New Font(gitem.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
-            End If
+            SetCaptionFont(gitem)
 
             gitem.Visible = GetGuideItemVisibility(gitem)
 
