@@ -118,7 +118,7 @@ Public Class Password_Form
         LBL_ExistingPassword.Visible = False
         TXT_ExistingPassword.Visible = False
         LBL_PasswordsDoNotMatch.Visible = False
-        TXT_ExistingPassword.Focus()
+        TXT_Password.Focus()
         ' With the designer sizes this is 19 + 20 + 19 + 20 - 10 = 68 px shorter.
         Me.Height = Me.Height - (LBL_ExistingPassword.Height + TXT_ExistingPassword.Height _
                     + LBL_ConfirmPassword.Height + TXT_ConfirmPassword.Height - 10)
