@@ -245,6 +245,7 @@ Friend Class PipeFittingLoss
                 Select Case mvarCategory(Index)
                     Case FittingLossItem.addlossCatEnum.addlossCatSpecial
                         LocalLoss = CalcSpecialAddLoss(Index) 'local function
+                        If mvarID(Index) = 801 And LocalLoss = -1 Then LocalLoss = 0
                     Case Else
                         If mvarLossIndex(Index) > 0 Then
                             CurrentAddLoss = AddLossMgr.AddLossItem(mvarLossIndex(Index))
@@ -352,7 +353,7 @@ Friend Class PipeFittingLoss
         If EXE_Mode Then On Error Resume Next
 
         'Check for invalid loss index
-        If LossIndex < 0 Or LossIndex > mvarNumAddLosses Then Exit Sub
+        If LossIndex < 1 Or LossIndex > mvarNumAddLosses Then Exit Sub
 
         ' Later rows shift down one place, so row numbers held by callers for rows after the
         ' removed one become stale.
