@@ -319,6 +319,7 @@ Partial Friend Class PipeFittingLoss_Form
         Dim FLEdit As New DBEdit_FittingLoss_Form
 
         FLEdit.ShowDialog()
+        FLEdit.Dispose()
 
 
     End Sub
