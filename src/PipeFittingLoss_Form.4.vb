@@ -272,7 +272,7 @@ Partial Friend Class PipeFittingLoss_Form
             ' The row's old value is taken out here and the new one is added back below. For
             ' example, a row holding 0.60 whose quantity goes from 2 to 3 at K 0.30 subtracts 0.60
             ' and adds 0.90. Without the subtraction the row would be counted twice.
-            mvarTotalCatK(GroupIndex) = mvarTotalCatK(GroupIndex) - LocalGrid.Cell(CellPropertySettings.flexcpData, LocalGrid.Row, 2)
+            If Not String.IsNullOrEmpty(LocalGrid.get_TextMatrix(LocalGrid.Row, 2)) Then mvarTotalCatK(GroupIndex) = mvarTotalCatK(GroupIndex) - LocalGrid.Cell(CellPropertySettings.flexcpData, LocalGrid.Row, 2)
 
             If Not String.IsNullOrEmpty(LocalGrid.get_TextMatrix(LocalGrid.Row, 1)) Then
                 'This item is checked . . . calculate loss for this item
