@@ -223,7 +223,6 @@ Partial Friend Class PipeFittingLoss_Form
 											If AddLossMgr.AddLossItem(addlossID).Category = FittingLossItem.addlossCatEnum.addlossCatFlange Then
 												TitleLine = TitleLine & vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
 												TitleLine = TitleLine & vbTab & GRD_AddLoss_Others.TextMatrix(itm, 1)
-												TitleLine = TitleLine & vbTab & GRD_AddLoss_Others.TextMatrix(itm, 1)
 												TitleLine = TitleLine & vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
 											Else
 												qty = CInt(GRD_AddLoss_Others.TextMatrix(itm, 1))
