@@ -46,13 +46,13 @@ Friend Class PipeHeatTransfer
         Get
             ' An out-of-range index returns 0 on Get and is ignored on Set.
             If (RadialNode < 0) Or (RadialNode > mvarMaxRadialNodes) Then Exit Property
-            If (AxialNode < 0) Or (AxialNode > mvarNumSections) Then Exit Property
+            If (AxialNode < 0) Or (AxialNode > mvarNumSections) Or (mvarTempProfile Is Nothing) Then Exit Property
 
             TempProfile = mvarTempProfile(RadialNode, AxialNode)
         End Get
         Set(ByVal Value As Double)
             If (RadialNode < 0) Or (RadialNode > mvarMaxRadialNodes) Then Exit Property
-            If (AxialNode < 0) Or (AxialNode > mvarNumSections) Then Exit Property
+            If (AxialNode < 0) Or (AxialNode > mvarNumSections) Or (mvarTempProfile Is Nothing) Then Exit Property
 
             mvarTempProfile(RadialNode, AxialNode) = Value
         End Set
