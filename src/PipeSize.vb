@@ -720,6 +720,20 @@ Class PipeSize
     End Function
 
     ''' <summary>
+    ''' Counts the sets that the BuildData write loops select, using the same filter.
+    ''' </summary>
+    Private Function CountBuildDataSets(ByVal SourceDBIndexes() As Integer, ByVal Origins() As Integer, ByVal NumSets As Integer, _
+                                        ByVal BuildDBIndex As Integer, ByVal OriginMST As Integer) As Integer
+        Dim Index As Integer
+        Dim ReturnValue As Integer = 0
+        For Index = 1 To NumSets
+            If (SourceDBIndexes(Index) = BuildDBIndex Or BuildDBIndex = -1) And _
+               (Origins(Index) = OriginMST Or OriginMST = -1) Then ReturnValue = ReturnValue + 1
+        Next Index
+        Return ReturnValue
+    End Function
+
+    ''' <summary>
     ''' Builds one library line for this size. BuildDBIndex -1 takes sets from every database and
     ''' OriginMST -1 takes every origin. The default names are written without filtering.
     ''' </summary>
@@ -733,8 +747,8 @@ Class PipeSize
 
         If EXE_Mode Then On Error Resume Next   ' Turn on local error handling.
 
-        LocalNumFrictionDataSets = NumFrictionDataSets(BuildDBIndex, OriginMST)
-        LocalNumInsulationDataSets = NumInsulationDataSets(BuildDBIndex, OriginMST)
+        LocalNumFrictionDataSets = CountBuildDataSets(mvarFrictionSourceDBIndex, mvarFrictionDataStructureOrigin, mvarNumFrictionDataSets, BuildDBIndex, OriginMST)
+        LocalNumInsulationDataSets = CountBuildDataSets(mvarInsulationSourceDBIndex, mvarInsulationDataStructureOrigin, mvarNumInsulationDateSets, BuildDBIndex, OriginMST)
         ' AddNewType uses an empty result to skip a database. A default set by the user forces a
         ' line even with no sets, so that default is still written.
         If LocalNumFrictionDataSets = 0 And LocalNumInsulationDataSets = 0 And _
