@@ -181,8 +181,14 @@ Friend Class PipeTypeSchedule
         End If
         'format potential data for model file
 
-        Dim n As Integer = NumFrictionDataSets(BuildDBIndex, OriginMST)
-        Dim m As Integer = NumInsulationDataSets(BuildDBIndex, OriginMST)
+        Dim n As Integer = 0
+        For i = 1 To mvarNumFrictionDataSets
+            If (mvarFrictionSourceDBIndex(i) = BuildDBIndex Or BuildDBIndex = -1) And (mvarFrictionDataStructureOrigin(i) = OriginMST Or OriginMST = -1) Then n = n + 1
+        Next i
+        Dim m As Integer = 0
+        For i = 1 To mvarNumInsulationDateSets
+            If (mvarInsulationSourceDBIndex(i) = BuildDBIndex Or BuildDBIndex = -1) And (mvarInsulationDataStructureOrigin(i) = OriginMST Or OriginMST = -1) Then m = m + 1
+        Next i
 
         ' Nothing is written when this database and origin hold no data sets, no default was
         ' picked by the user, and either the inner diameter is unset or the schedule did not come
