@@ -236,10 +236,11 @@ Partial Friend Class Pipe_Cls
 
 				Case 13
 					If ShowEquivalentLengths Then
-						' Value and unit share one cell here. "####0.00" turns 12.5 into "12.50".
+						' Value and unit each take a cell. "####0.00" turns 12.5 into "12.50".
 						If PipeTotalEquivLengthFeet > 0 Then
 							equivLength = Convert_From_Feet(EquivLengthUnits) * PipeTotalEquivLengthFeet
-							tempstr.Append(vbTab & Format(equivLength, "####0.00") & " " & GetCustomDisplayUnit(0, EquivLengthUnits))
+							tempstr.Append(vbTab & Format(equivLength, "####0.00"))
+							tempstr.Append(vbTab & GetCustomDisplayUnit(0, EquivLengthUnits))
 						Else
 							tempstr.Append(vbTab & vbTab)
 						End If
@@ -900,7 +901,6 @@ Partial Friend Class Pipe_Cls
 							tempstr.Append(vbTab)
 						End If
 					Else
-						tempstr.Append(vbTab & "N/A")
 						tempstr.Append(vbTab & "N/A")
 					End If
 
