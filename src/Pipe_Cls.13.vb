@@ -35,9 +35,9 @@ Partial Friend Class Pipe_Cls
             For i = 1 To mvarNumMDParameters
                 ' The grid grows in steps of 35 instead of sizing up front, because the final
                 ' width depends on which codes appear and on the two mode flags. Growth starts
-                ' once two or fewer columns remain to the right of Col. For example, with Cols =
-                ' 40 it triggers when Col reaches 37, and Cols becomes 75.
-                If Col >= .Cols - 3 Then
+                ' once three or fewer columns remain to the right of Col. For example, with Cols =
+                ' 40 it triggers when Col reaches 36, and Cols becomes 75.
+                If Col >= .Cols - 4 Then
                     .Cols = .Cols + 35
                     ' Row is set back to 0 after the resize so that the following .Text writes
                     ' still land in the header row.
