@@ -921,7 +921,7 @@ Partial Friend Class Pipe_Cls
                 End If
             Case Model_Data_ID.cmdMDPipeMStructBaseModulusValue
                 If UnitsExist(ModulusElasticityUnits) Then
-                    GetMDParameterValue = CStr(CommonStrings.ToSTR(ModulusElasticity) & " " & GetCustomDisplayUnit(UnitFamilies.Distance, CStr(ModulusElasticityUnits)))
+                    GetMDParameterValue = CStr(CommonStrings.ToSTR(ModulusElasticity) & " " & GetCustomDisplayUnit(UnitFamilies.Pressure, CStr(ModulusElasticityUnits)))
                 Else
                     GetMDParameterValue = CStr("Undefined")
                 End If
@@ -996,7 +996,7 @@ Partial Friend Class Pipe_Cls
                     Else
                         If FillingDrainingInitialState <> pipefillingPhaseEnum.pipefillingPhaseWholePipeVapor Then
                             If UnitsExist(FillingDrainingGasInitialUserSpecifiedTemperatureUnits) Then
-                                GetMDParameterValue = CStr(CommonStrings.ToSTR(FillingDrainingGasInitialUserSpecifiedTemperature) & " " & GetCustomDisplayUnit(UnitFamilies.Pressure, CStr(FillingDrainingGasInitialUserSpecifiedTemperatureUnits)))
+                                GetMDParameterValue = CStr(CommonStrings.ToSTR(FillingDrainingGasInitialUserSpecifiedTemperature) & " " & GetCustomDisplayUnit(UnitFamilies.Temperature, CStr(FillingDrainingGasInitialUserSpecifiedTemperatureUnits)))
                             Else
                                 GetMDParameterValue = CStr("Undefined")
                             End If
