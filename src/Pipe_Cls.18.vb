@@ -183,7 +183,7 @@ Partial Friend Class Pipe_Cls
         If OutputDependentDataOnly = False Then
             ' The length is written ahead of the text because the notes are not passed through
             ' RemoveFluidComma. The text can therefore contain commas.
-            sb.Append("," & CommonNumbers.CDecimalWrite(ToSTR(Notes.Length)))
+            sb.Append("," & CommonNumbers.CDecimalWrite(ToSTR(Notes.Trim.Length)))
             sb.Append("," & Notes.Trim)
         End If
 
@@ -223,7 +223,7 @@ Partial Friend Class Pipe_Cls
         ' ahead of them.
         HTResCount = 0
         For Index = 1 To 6
-            If mvarHTResistance(Index).Thickness > 0 Or mvarHTResistance(Index).ConvectionCoeff <> 0 Or mvarHTResistance(Index).ConductivitySourceType = 1 Then
+            If mvarHTResistance(Index).Thickness <> 0 Or mvarHTResistance(Index).ConvectionCoeff <> 0 Or mvarHTResistance(Index).ConductivitySourceType = 1 Then
                 HTResCount += 1
             End If
         Next Index
