@@ -242,6 +242,7 @@ Partial Friend Class Pipe_Cls
 					LabelY = 0.5 * (Me.mvarY(1) + Me.mvarY(CType(mGoPipe.RealLink, GoStroke).PointsCount)) - labelHeight
 				Else
 					If Me(unPointedSegNum) < Me(1) Then
+						LabelX = Me(unPointedSegNum)
 						LabelY = Me.mvarY(unPointedSegNum) - labelHeight
 					Else
 						LabelX = Me(unPointedSegNum) + cosX
