@@ -460,6 +460,7 @@ Partial Friend Class Pipe_Cls
                     End If
                 ElseIf Not UnitsExist(.ElevationUnits) Then
                     'Skip if no units so we don't zero out other values
+                    Elevation = mvarLengthSegmentEndElev(mvarNumLengthSegments)
                 Else
                     If Not EmptyString(.ElevationUnits) Then
                         Elevation = .PipeElevationFeet(mvarNumber) * Convert_From_Feet(.ElevationUnits)
