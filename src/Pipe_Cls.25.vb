@@ -608,7 +608,7 @@ Partial Friend Class Pipe_Cls
                             LineCount = LineCount + 1
                             LineData(LineCount) = "Number Turns= " &
                                  NumTurnsPerLen & " turns per " &
-                                 GetCustomDisplayUnit(eUnitFamily.HeatFlux, NumTurnsPerLenUnits)
+                                 GetCustomDisplayUnit(eUnitFamily.Length, NumTurnsPerLenUnits)
                             ListItemData(LineCount) = PopUpListConstants.popupNTurnsFlux
                         End If
 
