@@ -48,7 +48,7 @@ Partial Friend Class Pipe_Cls
 				Exit Sub
 			End If
 			
-			mGoPipe.RealLink.RemovePoint(VertexNum)
+			mGoPipe.RealLink.RemovePoint(VertexNum - 1)
 			' The coordinate arrays are resized to an upper bound of PointsCount and keep their
 			' leading values, so they follow the shorter link.
 			ReDim Preserve mvarXactual(mGoPipe.RealLink.PointsCount)
