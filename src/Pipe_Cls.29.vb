@@ -173,7 +173,7 @@ Partial Class Pipe_Cls
             ' default dataset.
             If DatasetIndexManual = 0 Then
                 DatasetName = .FrictionDataSetDefault
-                DatasetIndex = .FrictionDataSetIndex(RoughnessDB, -1)
+                DatasetIndex = .FrictionDataSetIndex(DatasetName, -1)
             Else
                 DatasetName = DatasetNameManual
                 DatasetIndex = DatasetIndexManual
