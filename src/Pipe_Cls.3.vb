@@ -605,7 +605,7 @@ ExitHop:
     Friend Property Xwksp(ByVal Index As Integer) As Single
         Get
             If EXE_Mode Then On Error Resume Next
-            If Index < 0 Or Index > mGoPipe.RealLink.PointsCount Then
+            If Index <= 0 Or Index > mGoPipe.RealLink.PointsCount Then
                 Xwksp = 0
             Else
                 Xwksp = mvarX(Index)
