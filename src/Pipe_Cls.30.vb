@@ -209,7 +209,6 @@ Partial Friend Class Pipe_Cls
                     Case 1
                         'roughness
                         If ResetFlag Then
-                            mvareps = mvarStoredRoughness
                             Select Case mvarRoughnessType
                                 Case 0, 10, 1
                                     mvareps = mvarStoredRoughness
