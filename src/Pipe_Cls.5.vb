@@ -110,7 +110,7 @@ Partial Friend Class Pipe_Cls
                             CheckFlag = AddCheckBoxGridRow(GEGrid, "Wetted Perimeter", NoneText, 0, 58, "", False, "")
                         End If
                     Case GeomTypeEnum.gtWOUNDCOIL
-                        If UnitsExist(NonCylinderDimension1Units) Then
+                        If UnitsExist(IDUnits) Then
                             CheckFlag = AddCheckBoxGridRow(GEGrid, "Hydraulic Diameter", (ToSTR(mvarID) & " " & GetCustomDisplayUnit(10, IDUnits)), 0, 9, "", False, "")
                         Else
                             CheckFlag = AddCheckBoxGridRow(GEGrid, "Hydraulic Diameter", NoneText, 0, 9, "", False, "")
@@ -535,7 +535,7 @@ Partial Friend Class Pipe_Cls
                                 Else
                                     CheckFlag = AddCheckBoxGridRow(GEGrid, "Heat Trace Power per Length", NoneText, 0, 147, "", False, "")
                                 End If
-                                If UnitsExist(CStr(NumTurnsPerLen)) Then
+                                If UnitsExist(NumTurnsPerLenUnits) Then
                                     CheckFlag = AddCheckBoxGridRow(GEGrid, "Number Turns per Length", (CStr(NumTurnsPerLen) & " turns/" & GetCustomDisplayUnit(14, NumTurnsPerLenUnits)), 0, 148, "", False, "")
                                 Else
                                     CheckFlag = AddCheckBoxGridRow(GEGrid, "Number Turns per Length", NoneText, 0, 148, "", False, "")
