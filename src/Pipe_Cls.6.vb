@@ -389,9 +389,10 @@ Partial Friend Class Pipe_Cls
                             ' (pressure, density, viscosity, vapour pressure, coefficient, bulk
                             ' modulus) change nothing.
                             Case Pipe_Cls.pipelistItems.pipelistHTModel
+                                Dim bHTModelChanged As Boolean = (HeatTransferModel <> source.HeatTransferModel)
                                 HeatTransferModel = source.HeatTransferModel
                                 'transfer system properites if the source model changes from no HT
-                                If HeatTransferModel <> source.HeatTransferModel And (source.HeatTransferModel = HT.Convection Or source.HeatTransferModel = HT.Convection_HeatFlux Or source.HeatTransferModel = HT.Convection_HeatTrace Or source.HeatTransferModel = HT.BuriedPipe) Then
+                                If bHTModelChanged And (source.HeatTransferModel = HT.Convection Or source.HeatTransferModel = HT.Convection_HeatFlux Or source.HeatTransferModel = HT.Convection_HeatTrace Or source.HeatTransferModel = HT.BuriedPipe) Then
                                     mvarHTResistance(1).CopyMeFrom(source.HTResistance(1))
                                     mvarHTResistance(2).CopyMeFrom(source.HTResistance(2))
                                     mvarHTResistance(3).CopyMeFrom(source.HTResistance(3))
@@ -1342,6 +1343,7 @@ Partial Friend Class Pipe_Cls
             ChkPipeMSTConsistency(SourcePipe.PipeIndex, SourcePipe.Geometry, geo, ConsistencyErrorText)
             If geo <> 0 Then
                 mvarErrorString = ConsistencyErrorText & "'. Material and diameter changes not made."
+                AddStringToErrorArray(mvarErrorString)
                 BadChange = True
                 CopyMeFromMST(pipename, False)
             End If
