@@ -11,7 +11,7 @@ Partial Class Pipe_Cls
         With PipeObj(OtherPipeIndex).AddLossObj
             For LossIndex = 1 To .NumAddLosses
                 j = mvarAddLossObj.NumAddLosses
-                For OtherPipeLossIndex = 1 To j
+                For OtherPipeLossIndex = j To 1 Step -1
                     If mvarAddLossObj.LossID(OtherPipeLossIndex) = .LossID(LossIndex) Then
                         ' Only a strictly larger quantity is reduced; equal or smaller drops the
                         ' shared loss, e.g. 3 against 3 removes it.
