@@ -477,12 +477,12 @@ Partial Friend Class Pipe_Cls
                                     ' Clearing and reparsing the empty string keeps AddLossObj in
                                     ' step with PipeLossString before Losses takes the new value.
                                     AddLossObj.ParseLossString(PipeLossString, False)
-                                    Losses = NewSingleParam
+                                    Losses = LocalSingleVar
                                 Case Else
                                     'Modify
-                                    PipeLossString = ToSTR(800) & ":" & "1" & ":" & CDecimalWrite(ToSTR(NewSingleParam)) & ":" & "-1"
+                                    PipeLossString = ToSTR(800) & ":" & "1" & ":" & CDecimalWrite(ToSTR(LocalSingleVar)) & ":" & "-1"
                                     AddLossObj.ParseLossString(PipeLossString, False)
-                                    Losses = NewSingleParam
+                                    Losses = LocalSingleVar
                             End Select
                         Else
                             ChangePipeParams = ChangeObjErrorEnum.chngerrParamValueInvalid
