@@ -840,11 +840,15 @@ Partial Friend Class Pipe_Cls
         Dim startElev, endElev As Single
         ' The first segment starts at the upstream junction's elevation for this pipe and the
         ' last ends at the downstream junction's. Inner segments run between stored end
-        ' elevations. With only one segment this branch is taken, so its end comes from the
-        ' stored end elevation, not the downstream junction.
+        ' elevations. With only one segment this branch is taken, and its end comes from the
+        ' downstream junction.
         If LengthSegNumber = 1 Then
             startElev = GlobalDeclarations.JctObj(UpstreamJctIndex).PipeElevationFeet(mvarNumber)
-            endElev = mvarLengthSegmentEndElevFeet(LengthSegNumber)
+            If mvarNumLengthSegments = 1 Then
+                endElev = GlobalDeclarations.JctObj(DownstreamJctIndex).PipeElevationFeet(mvarNumber)
+            Else
+                endElev = mvarLengthSegmentEndElevFeet(LengthSegNumber)
+            End If
         ElseIf LengthSegNumber = mvarNumLengthSegments Then
             startElev = mvarLengthSegmentEndElevFeet(LengthSegNumber - 1)
             endElev = GlobalDeclarations.JctObj(DownstreamJctIndex).PipeElevationFeet(mvarNumber)
