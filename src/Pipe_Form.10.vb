@@ -352,6 +352,7 @@ Partial Friend Class Pipe_Form
                 End If
 
                 Units_Mod.Load_Velocity_Units(CMB_FluidVelocity_PipeDepthUnits)
+                LBL_FluidVelocity_PipeDepth.Text = "Fluid Velocity:"
 
                 ' All three models in this case read the FluxTempProfile entry of HTResistance.
                 ' Fluid velocity and the air/water choice are enabled only when that entry has
