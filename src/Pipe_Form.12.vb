@@ -93,7 +93,7 @@ Partial Friend Class Pipe_Form
                 Call PipeConstraints.LoadConstraintList(LST_Constraints, -2)
                 For Upstream = 1 To .NumConstraints
                     Downstream = Find_ListBox_ListIndex(LST_Constraints, .ConstraintName(Upstream), False, False)
-                    LST_Constraints.SetItemChecked(Downstream, True)
+                    If Downstream >= 0 Then LST_Constraints.SetItemChecked(Downstream, True)
                 Next Upstream
                 ' These buttons are enabled only when the constraint list has items.
                 BTN_SelectConstraint_All.Enabled = (LST_Constraints.Items.Count > 0)
@@ -127,7 +127,7 @@ Partial Friend Class Pipe_Form
                             'Do nothing
                         Else
                             RangeIndex = Find_ListBox_ListIndex(LST_SizeRanges, .PipeSizeRangeName, False, False)
-                            LST_SizeRanges.SetSelected(RangeIndex, True)
+                            If RangeIndex >= 0 Then LST_SizeRanges.SetSelected(RangeIndex, True)
                         End If
 
                         ' LST_SizeRanges_SelectedIndexChanged exits while LoadFlag is True, so
