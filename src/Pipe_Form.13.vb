@@ -695,6 +695,7 @@ Partial Friend Class Pipe_Form
 
                 If Response = System.Windows.Forms.DialogResult.No Then
                     KeyCode = 0
+                    eventArgs.SuppressKeyPress = True
                     TXT_TotalK.Text = ToSTR(FormPipeObj.Losses)
                     CloseFormFlag = False
                     Exit Sub
