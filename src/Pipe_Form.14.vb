@@ -159,7 +159,7 @@ Partial Friend Class Pipe_Form
 						CMB_Type.SelectedIndex = Find_ComboBox_ListIndex(CMB_Type, .MType, False, False)
 					End With
 				End If
-				If MaterialName = CMB_Material.Text And Size = CMB_Size.Text And Type = CMB_Type.Text Then ResetFrictionData(FrictionDBType, FrictionDataSet, FrictionModel, FrictionValue, FrictionValueUnits)
+				If MaterialName = CMB_Material.Text And Size = CMB_Size.Text And Type = MSTTrimSTD(CMB_Type.Text) Then ResetFrictionData(FrictionDBType, FrictionDataSet, FrictionModel, FrictionValue, FrictionValueUnits)
 				If IsAutomatedSizingUsedAny() Then
 					If OptimizationData.OptimizeLevel = 5 Or OptimizationData.OptimizeLevel = 4 Then
 						' A common size group label takes priority over the candidate set label.
@@ -502,7 +502,7 @@ Partial Friend Class Pipe_Form
                         For i As Integer = 1 To i2
                             'keep track of the default material set index
                             If (.InsulationDescription(i) = .InsulationDataSetDefault) Then
-                                CurrentIndex = i - 1
+                                CurrentIndex = Array.IndexOf(descs, .InsulationDescription(i) & .InsulationDatabaseNameAppend(i), 1, i2) - 1
                                 Exit For
                             End If
                         Next
@@ -561,7 +561,7 @@ Partial Friend Class Pipe_Form
             'set value last set or the default
             If (CurrentIndex <> -1) Then
                 .SelectedItem = .RENVEVIAList(CurrentIndex)
-            ElseIf (CurrentIndexName <> -1 And KSourceIndex(CMB_InsulationDataSource.Text) <> InsulationDataSource.Unspecified) Then
+            ElseIf (CurrentIndexName <> -1 And CurrentIndexName < .RENVEVIAList.Count And KSourceIndex(CMB_InsulationDataSource.Text) <> InsulationDataSource.Unspecified) Then
                 .SelectedItem = .RENVEVIAList(CurrentIndexName)
             Else
                 .SelectedItem = .RENVEVIAList(0) 'default to first entry
