@@ -544,6 +544,7 @@ Partial Friend Class Pipe_Form
         End If
         ' The end cap is drawn last so it covers the ends of the fluid tiles.
         FillingGraphics.DrawImage(FillingEndCap, endCapPoint)
+        FillingGraphics.Dispose()
         PIC_FillingPipe.Image = FillingPipe
     End Sub
 
