@@ -23,7 +23,9 @@ Partial Friend Class Pipe_Form
                         ' length, both converted to feet first so their units may differ. For
                         ' example, 30 ft in a 120 ft pipe drawn from X = 100 to X = 300 gives 100
                         ' + 200 × 0.25 = 150.
-                        InterfaceLocation.X = Origin.X + Round((EndPipePoint.X - Origin.X) * CDbl(TXT_FillingDraining_InterfaceLocation.Text) * Convert_To_Feet(CMB_FillingDraining_InterfaceLocationUnits.Text) / (CDbl(TXT_Length.Text) * Convert_To_Feet(CMB_Length.Text)))
+                        If CDbl(TXT_Length.Text) * Convert_To_Feet(CMB_Length.Text) <> 0 Then
+                            InterfaceLocation.X = Origin.X + Round((EndPipePoint.X - Origin.X) * CDbl(TXT_FillingDraining_InterfaceLocation.Text) * Convert_To_Feet(CMB_FillingDraining_InterfaceLocationUnits.Text) / (CDbl(TXT_Length.Text) * Convert_To_Feet(CMB_Length.Text)))
+                        End If
                     End If
                 Case fillingInterfaceTypeEnum.fillingInterfaceTypeVolume
                     If IsNumeric(TXT_FillingDraining_InterfaceLocation.Text) And IsNumeric(TXT_Length.Text) And IsNumeric(TXT_InnerDiameter.Text) And IsUnitsInFamily(2, CMB_FillingDraining_InterfaceLocationUnits.Text) Then
@@ -31,7 +33,9 @@ Partial Friend Class Pipe_Form
                         ' volume L·π·D²/4, written here as V·4/(L·π·D²), all in feet. For example,
                         ' L = 10 ft and D = 1 ft hold 7.854 ft³, so V = 3.927 ft³ lands halfway
                         ' along the drawing.
-                        InterfaceLocation.X = Origin.X + Round((EndPipePoint.X - Origin.X) * CDbl(TXT_FillingDraining_InterfaceLocation.Text) * Convert_To_Feet_Cubed(CMB_FillingDraining_InterfaceLocationUnits.Text) * 4 / (CDbl(TXT_Length.Text) * Convert_To_Feet(CMB_Length.Text) * PI * (CDbl(TXT_InnerDiameter.Text) * Convert_To_Feet(CMB_InnerDiameterUnits.Text)) ^ 2))
+                        If CDbl(TXT_Length.Text) * Convert_To_Feet(CMB_Length.Text) <> 0 Then
+                            InterfaceLocation.X = Origin.X + Round((EndPipePoint.X - Origin.X) * CDbl(TXT_FillingDraining_InterfaceLocation.Text) * Convert_To_Feet_Cubed(CMB_FillingDraining_InterfaceLocationUnits.Text) * 4 / (CDbl(TXT_Length.Text) * Convert_To_Feet(CMB_Length.Text) * PI * (CDbl(TXT_InnerDiameter.Text) * Convert_To_Feet(CMB_InnerDiameterUnits.Text)) ^ 2))
+                        End If
                     End If
             End Select
         End If
