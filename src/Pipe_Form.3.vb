@@ -64,14 +64,14 @@ Partial Friend Class Pipe_Form
 			
 			With GRD_PipeElev
 				' The sorted entries are written back from row 1, except the last and largest key.
-				' Unfilled rows up to Rows - 2 are then cleared, and the last grid row is never
-				' touched here.
+				' When any entry was kept, unfilled rows up to Rows - 2 are then cleared, and the
+				' last grid row is never touched here.
 				For i As Integer = 0 To IntermediateElevationMap.count - 2 Step 1
 					.TextMatrix(i + 1, 1) = IntermediateElevationMap.keys(i).ToString
 					.TextMatrix(i + 1, 2) = IntermediateElevationMap.values(i).ToString
 				Next 
 				
-				For i As Integer = IntermediateElevationMap.count To .Rows - 2 Step 1
+				For i As Integer = IntermediateElevationMap.count To If(IntermediateElevationMap.count > 0, .Rows - 2, -1) Step 1
 					.TextMatrix(i, 1) = ""
 					.TextMatrix(i, 2) = ""
 				Next 
