@@ -148,7 +148,7 @@ Partial Friend Class Pipe_Form
                             If KSourceIndex(.TextMatrix(eventArgs.Row, 2)) = 1 Then
                                 SetThicknessInGrid(eventArgs.Row)
                             End If
-                        Case 3 To 5
+                        Case 3 To 6
                             If KSourceIndex(.TextMatrix(eventArgs.Row, 2)) = 1 Then      'pipe material
                                 SetThicknessInGrid(eventArgs.Row)
                             End If
