@@ -172,8 +172,8 @@ Partial Friend Class Pipe_Form
             ElseIf ColOnFocus = 0 And RowOnFocus = 0 Then
                 ' Records the cell of the first edit only. Both values stay set until AfterEdit
                 ' clears them back to zero.
-                ColOnFocus = eventArgs.Row
-                RowOnFocus = eventArgs.Col
+                ColOnFocus = eventArgs.Col
+                RowOnFocus = eventArgs.Row
             End If
         End With
 
@@ -403,7 +403,7 @@ Partial Friend Class Pipe_Form
                                 TXT_FluidVelocity_PipeDepth.BackColor = WhiteBackground
                             End If
 
-                        Case HeatTransferValues.nconstantinsulatedsurface, HeatTransferValues.nconstantinsulatedsurfaceconvection
+                        Case HeatTransferValues.nconstantinsulatedsurface, HeatTransferValues.nconstantinsulatedsurfaceconvection, HeatTransferValues.nconstantinsulatedsurfaceconvectiontracing
                             TXT_TAmb.BackColor = WhiteBackground
                             TXT_HeatFlux.BackColor = WhiteBackground
 
