@@ -296,10 +296,17 @@ Module PolynomialRoot_Mod
 
         End Select
 
-        ' The largest resolvent root is used; the square root and t/F need it positive.
-        F = System.Math.Sqrt(H)
-        G = (s + H - t / F) / 2.0
-        H = (s + H + t / F) / 2.0
+        ' The largest resolvent root is used; the square root and t/F need it positive. When it
+        ' is not positive, t is zero and the reduced quartic is a quadratic in y^2.
+        If (H <= 0.0) Then
+            F = 0.0
+            G = (s - System.Math.Sqrt(s * s - 4.0 * v)) / 2.0
+            H = (s + System.Math.Sqrt(s * s - 4.0 * v)) / 2.0
+        Else
+            F = System.Math.Sqrt(H)
+            G = (s + H - t / F) / 2.0
+            H = (s + H + t / F) / 2.0
+        End If
         QUADRATIC(1.0, F, G, y1, y2, nroot1)
         QUADRATIC(1.0, -F, H, y3, RR, nroot2)
 
@@ -403,12 +410,12 @@ Module PolynomialRoot_Mod
         X1 = 0.0
         X2 = 0.0
         Rad = C2 * C2 - 4.0 * C1 * C3
-        ' Only Rad > 0 yields roots; otherwise nroot, X1 and X2 stay 0.
-        If (Rad > 0.0) Then
+        ' Only Rad >= 0 yields roots; otherwise nroot, X1 and X2 stay 0.
+        If (Rad >= 0.0) Then
             'two real roots
-            q = -0.5 * (C2 + System.Math.Sign(C2) * System.Math.Sqrt(Rad))
+            q = -0.5 * (C2 + If(C2 >= 0.0, 1.0, -1.0) * System.Math.Sqrt(Rad))
             X1 = q / C1
-            X2 = C3 / q
+            X2 = If(q = 0.0, X1, C3 / q)
             nroot = 2
             Exit Sub
         End If
