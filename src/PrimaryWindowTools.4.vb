@@ -115,11 +115,11 @@ Partial Module PrimaryWindowTools
 
         If IsAutomatedSizingUsedAny Then
 
-            If PipeConstraints.NumConstraintSets > 0 Then
+            ' The list is cleared before the constraint sets are checked, so with none the
+            ' menu is left empty.
+            FORMMenus.tb_View_ColorDRs.CommandLinks.Clear()
 
-                ' The list is cleared only when there is at least one constraint set. With none,
-                ' the menu keeps whatever it held before.
-                FORMMenus.tb_View_ColorDRs.CommandLinks.Clear()
+            If PipeConstraints.NumConstraintSets > 0 Then
 
                 FirstMenu = False
 
@@ -225,12 +225,12 @@ Partial Module PrimaryWindowTools
             Case PipeTransSpecialOptions.SpecialOptionCavPercentLength
                 Return ComponentData.TransientControl.IsCavitationModeled
             Case PipeTransSpecialOptions.SpecialOptionCavPercentLengthExceptFillingDraining
-                Return ((ComponentData.TransientControl.CavitationModel = cavitationModelEnum.cavitationModelNone))
+                Return ((ComponentData.TransientControl.CavitationModel <> cavitationModelEnum.cavitationModelNone) AndAlso (ComponentData.TransientControl.CavitationModel <> cavitationModelEnum.cavitationModelFillingDraining))
             Case PipeTransSpecialOptions.SpecialOptionCavityA
                 Return ComponentData.TransientControl.IsCavitationModeled
-            ' This returns True only when no cavitation model is set.
+            ' This returns True only when a cavitation model other than filling-draining is set.
             Case PipeTransSpecialOptions.SpecialOptionCavityAExceptFillingDraining
-                Return ((ComponentData.TransientControl.CavitationModel = cavitationModelEnum.cavitationModelNone))
+                Return ((ComponentData.TransientControl.CavitationModel <> cavitationModelEnum.cavitationModelNone) AndAlso (ComponentData.TransientControl.CavitationModel <> cavitationModelEnum.cavitationModelFillingDraining))
             Case PipeTransSpecialOptions.SpecialOptionMassBalanceError
                 Return PipesSupportPartiallyFull
             Case PipeTransSpecialOptions.SpecialOptionSpare
