@@ -14,11 +14,12 @@ Partial Module PrimaryWindowTools
 
             For i As Integer = 0 To contextMenu.Items.Count - 1
                 Try
-                    ' Items that are not ToolStripButton fail this cast and are skipped, but still
-                    ' count toward the returned index.
-                    Dim menuSmall As ToolStripButton = CType(contextMenu.Items.Item(i), ToolStripButton)
+                    ' Items that are neither ToolStripButton nor ToolStripMenuItem are skipped, but
+                    ' still count toward the returned index.
+                    Dim menuSmall As ToolStripItem = contextMenu.Items.Item(i)
 
-                    If menuSmall.Checked Then
+                    If (TypeOf menuSmall Is ToolStripButton AndAlso CType(menuSmall, ToolStripButton).Checked) OrElse
+                       (TypeOf menuSmall Is ToolStripMenuItem AndAlso CType(menuSmall, ToolStripMenuItem).Checked) Then
                         Return i
                     End If
                 Catch ex As Exception
@@ -29,8 +30,9 @@ Partial Module PrimaryWindowTools
             Dim t As ToolStrip = tsi.Owner
             For i As Integer = 0 To t.Items.Count - 1
                 Try
-                    Dim ts As ToolStripButton = CType(t.Items.Item(i), ToolStripButton)
-                    If ts.Checked Then
+                    Dim ts As ToolStripItem = t.Items.Item(i)
+                    If (TypeOf ts Is ToolStripButton AndAlso CType(ts, ToolStripButton).Checked) OrElse
+                       (TypeOf ts Is ToolStripMenuItem AndAlso CType(ts, ToolStripMenuItem).Checked) Then
                         Return i
                     End If
                 Catch ex As Exception
