@@ -291,8 +291,8 @@ Partial Friend Class PrintAdvanced_Form
         CHK_PrintGrid.Enabled = False
         CHK_PrintGrid.CheckState = CheckState.Unchecked
         ActiveFORM = Nothing
-        PrintSpecialForm = New PrintAdvanced_Form
-        Call PrintSpecialForm.ShowDialog(Me)
+        PrintSpecialForm = Me
+        Call PrintSpecialForm.ShowDialog()
     End Sub
 
     Friend Sub ShowFile()
@@ -333,8 +333,8 @@ Partial Friend Class PrintAdvanced_Form
         CHK_PrintGrid.Enabled = False
         CHK_PrintGrid.CheckState = CheckState.Unchecked
         ActiveFORM = Nothing
-        PrintSpecialForm = New PrintAdvanced_Form
-        Call PrintSpecialForm.ShowDialog(Me)
+        PrintSpecialForm = Me
+        Call PrintSpecialForm.ShowDialog()
     End Sub
 
     ''' <summary>
