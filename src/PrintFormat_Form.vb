@@ -599,9 +599,9 @@ Friend Class PrintFormat_Form
 							With CType(child.CTRL, C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
 								'This code copies the values from the grid to the excel spreadsheet
 								Dim tbl_name As String = child.Name.Replace("&&", "&").Replace("/", "").Replace(" Results", "")
-								' The sheet name is cut to 30 characters because Excel limits
-								' sheet names to 31.
-								If tbl_name.Length > 30 Then tbl_name = tbl_name.Substring(0, 30)
+								' The sheet name, prefix included, is cut to 30 characters
+								' because Excel limits sheet names to 31.
+								If (number & tbl_name).Length > 30 Then tbl_name = tbl_name.Substring(0, 30 - number.Length)
 								' The grid on screen is changed in place for the export. Its
 								' original cell values are kept here and written back once
 								' SaveExcel returns.
@@ -630,15 +630,18 @@ Friend Class PrintFormat_Form
 							Next
 							' IncludeFixedCells sends the header rows and columns to the sheet
 							' along with the data.
-							.SaveExcel(FORMMDI.CMDialogSave.FileName, number & tbl_name, C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
-							' Clearing ColDataType before putting back the held values returns
-							' each column to untyped data, as it was before the export.
-							For c = 0 To .Cols - 1
-								.ColDataType(c) = Nothing
+							Try
+								.SaveExcel(FORMMDI.CMDialogSave.FileName, number & tbl_name, C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
+							Finally
+								' Clearing ColDataType before putting back the held values returns
+								' each column to untyped data, as it was before the export.
+								For c = 0 To .Cols - 1
+									.ColDataType(c) = Nothing
 									For r = 0 To .Rows - 1
 										.SetData(r, c, hold(r, c))
 									Next
 								Next
+							End Try
 							End With
 						ElseIf TypeOf (child.CTRL) Is ListBox Then
 							Try
@@ -706,6 +709,7 @@ Friend Class PrintFormat_Form
 				Next
 			Catch ex As Exception
 				ShowMessage(ex, Me, "")
+				Exit Sub
 			End Try
 		Else
 			Exit Sub
