@@ -18,6 +18,8 @@ Friend Class PrintRange_Form
   End Sub
   Private Sub BTN_OK_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_OK.Click
 
+    Cancelled = False
+
     Me.Close()
 
   End Sub
@@ -43,8 +45,8 @@ Friend Class PrintRange_Form
   Private Sub PrintRangeForm_Load(sender As Object, e As EventArgs) Handles Me.Load
 
     Call CommonControls.SetFonts(Me)
-    ' Reset on each load, so a reused form reports Cancelled only after a Cancel click.
-    Cancelled = False
+    ' Reset on each load, so a reused form reports not Cancelled only after an OK click.
+    Cancelled = True
 
   End Sub
 
