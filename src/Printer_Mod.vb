@@ -427,6 +427,7 @@ Module Printer_Mod
                     Dim bm As New Bitmap(rect.Width, rect.Height, Drawing.Imaging.PixelFormat.Format32bppRgb)
                     Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bm)
                     g.CopyFromScreen(CInt(loc.X), CInt(loc.Y), 0, 0, rect.Size, CopyPixelOperation.SourceCopy)
+                    g.Dispose()
 
 
                     System.Windows.Forms.Application.DoEvents()
@@ -514,6 +515,8 @@ Module Printer_Mod
                         End Select
 
                     End If
+
+                    bm.Dispose()
 
                 End If
 
