@@ -512,7 +512,7 @@ Partial Friend Class Pump
                     ' size, so this test relies on that ordering of the enum.
                     If SlurryDerateMethod >= Pump.DerateMethodEnum.FromPercentFines Then
                         If SlurryDerateImpellerLink = 0 Then
-                            ClipSB.Append("See Configuration" & vbTab)
+                            ClipSB.Append(vbTab & "See Configuration" & vbTab)
                         Else
                             ClipSB.Append(vbTab & ToSTR(SlurryDerateImpellerSize))
                             ClipSB.Append(vbTab & GetCustomDisplayUnit(LENGTH_UNITS, SlurryDerateImpellerSizeUnits.Trim()))
