@@ -76,7 +76,7 @@ Partial Friend Class Pump
         If DataStringVersion <= 13 Then
             ' Only strings from a classic app at version 9.0 with "Percent" units have their
             ' pressure type moved to 8.
-            If Not String.IsNullOrEmpty(PrevAppVersion) And PressureType > 1 Then
+            If Not String.IsNullOrEmpty(PrevAppVersion) And PressureType = 1 Then
                 If GetAppNumber(PrevAppVersion) = appNumbers.appNumberClassic And GetAppVersion(PrevAppVersion) = 9.0! Then
                     If PressureUnits = "Percent" Then PressureType = 8
                 End If
