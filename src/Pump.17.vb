@@ -317,7 +317,7 @@ Partial Friend Class Pump
             If UnitsExist(DesignFlowHeadUnits) Then
                 NumLines = NumLines + 1
                 poptype(NumLines) = 105
-                popupstr(NumLines) = "Design Flowrate= " + ToSTR(DesignFlowHead) + " " + DesignFlowHeadUnits
+                popupstr(NumLines) = "Design Flowrate= " + ToSTR(DesignFlowHead) + " " + GetCustomDisplayUnit(GetFlowUnitFamily(FlowType), DesignFlowHeadUnits)
             ElseIf TypeFlag = 2 Then
                 NumLines = NumLines + 1
                 poptype(NumLines) = 105
