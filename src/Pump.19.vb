@@ -123,6 +123,7 @@ Partial Friend Class Pump
                     End If
                 End If
                 If PumpCategory = 5 Then
+                    mvarNumPropDefs = mvarNumPropDefs + 1
                     mvarPropDefString(mvarNumPropDefs) = "Rated Speed"
                     If RatedPumpSpeedRPM <= 0 Then
                         JctPropertiesOK = False
@@ -351,7 +352,7 @@ Partial Friend Class Pump
                 If Not CommonStrings.UnitsExist(SubmergedPumpDepthUnits) Then
                     JctPropertiesOK = False
                     mvarPropDefStatus(mvarNumPropDefs) = 0
-                Else
+                ElseIf mvarPropDefStatus(mvarNumPropDefs) <> 0 Then
                     mvarPropDefStatus(mvarNumPropDefs) = 1
                 End If
             End If
@@ -360,7 +361,7 @@ Partial Friend Class Pump
                 If Not CommonStrings.UnitsExist(SubmergedPumpTemperatureUnits) Then
                     JctPropertiesOK = False
                     mvarPropDefStatus(mvarNumPropDefs) = 0
-                Else
+                ElseIf mvarPropDefStatus(mvarNumPropDefs) <> 0 Then
                     mvarPropDefStatus(mvarNumPropDefs) = 1
                 End If
             End If
