@@ -134,6 +134,7 @@ Partial Friend Class Pump
     mvarNumConstraints = mvarNumConstraints - 1
     ' This shrinks the upper bound by one, matching the reduced count.
     ReDim Preserve mvarConstraintName(mvarNumConstraints)
+    RemoveConstraint = True
 
     Exit Function
 ERROR_LABEL:
