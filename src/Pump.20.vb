@@ -197,7 +197,7 @@ Partial Friend Class Pump
                 ' kept.
                 NewString = NewString.Substring(0, PasteStringStartPos) & ToSTR(NumNodes)
                 IPos = tempIPos
-                For VarNum1 = 1 To NumNodes
+                For VarNum1 = 1 To Math.Abs(NumNodes)
                     tempConfigDataString.ParseData(ScenarioString, IPos, SepType, ScenarioDataVer, TempScenarioNum)
                     NewString = NewString & tempConfigDataString.BuildData(CurrentBuildVer)
                 Next VarNum1
