@@ -351,7 +351,7 @@ Partial Friend Class Pump
 				Select Case PressureType
 					Case GlobalDeclarations.PumpPressureTypeEnum.Pressure
 					Case GlobalDeclarations.PumpPressureTypeEnum.Head
-						PressureRise = PressureRise / (Density * 0.0069444438888889)
+						PressureRise = PressureRise * Density * LocalG * 0.0069444438888889
 				End Select
 			End With
 		End If
