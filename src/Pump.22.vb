@@ -476,7 +476,7 @@ Partial Friend Class Pump
                     PipeIndex = PipeIndexFromTag(JctObj(Me.ParentJctIndex).PipeNumber(2))
                 End If
                 If PipeIndex <> 0 Then
-                    localSuctionDensity = CSng(PipeObj(PipeIndex).OutputRhoStatic(2))
+                    localSuctionDensity = CSng(PipeObj(PipeIndex).OutputRhoStatic(1))
                 End If
             End If
             ' Fall back to a default density if none was found.
@@ -576,7 +576,7 @@ Partial Friend Class Pump
         Dim NewXVal As Single
         Dim NewYVal As Single
         Dim LocalDensity As Single = -1
-        Dim LocalG As Single = -1
+        Dim LocalG As Single = 1
         Dim YIndex As Integer
         Dim PipeIndex As Integer
         Dim localPumpFlow As Double
@@ -672,7 +672,7 @@ Partial Friend Class Pump
         Dim NewYVal As Single
         Dim YIndex As Integer
         Dim LocalDensity As Single = -1
-        Dim LocalG As Single = -1
+        Dim LocalG As Single = 1
 
         If Me.ParentJctIndex <= 0 Then Exit Sub
 
@@ -690,9 +690,9 @@ Partial Friend Class Pump
                     ' pump type is mass flow.
                     NewXVal = NewXVal * getDensity() / GetCurveRefDensity()
                 End If
-                ' Turbine flow scales inversely with speed, so at speed 1.2 each flow point is
-                ' divided by 1.2. NewTurbineSpeed must be nonzero.
-                NewXVal = NewXVal / NewTurbineSpeed
+                ' Turbine flow scales with speed, so at speed 1.2 each flow point is
+                ' multiplied by 1.2. NewTurbineSpeed must be nonzero.
+                NewXVal = NewXVal * NewTurbineSpeed
 
                 If (.YValueSolverUnits(RowIndex, YIndex) <= GetSpecialOutputFlags(0, False)) Then
                     'No adjustment for flag settings.
