@@ -103,13 +103,13 @@ Partial Friend Class Pump
                             If IsUnitsInFamily(4, NewUnitsParam) = False Then
                                 ' Incompatible units are reported but do not stop the change: the
                                 ' value is still set in the current units.
-                                SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
+                                If Not IsNothing(SetInfo) Then SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
                             Else
                                 DesignFlowHeadUnits = NewUnitsParam
                             End If
                         Else
                             If IsUnitsInFamily(5, NewUnitsParam) = False Then
-                                SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
+                                If Not IsNothing(SetInfo) Then SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
                             Else
                                 DesignFlowHeadUnits = NewUnitsParam
                             End If
@@ -171,13 +171,13 @@ Partial Friend Class Pump
                     Else
                         If DeltaPressureType = 1 Then
                             If IsUnitsInFamily(11, NewUnitsParam) = False Then
-                                SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
+                                If Not IsNothing(SetInfo) Then SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
                             Else
                                 DeltaPressureUnits = NewUnitsParam
                             End If
                         Else
                             If IsUnitsInFamily(0, NewUnitsParam) = False Then
-                                SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
+                                If Not IsNothing(SetInfo) Then SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
                             Else
                                 DeltaPressureUnits = NewUnitsParam
                             End If
@@ -238,7 +238,7 @@ Partial Friend Class Pump
                     If Not IsNothing(SetInfo) Then
                         SetInfo.ParamPreviousValue = ImpellerData
                     End If
-                    SglVal = ImpellerData
+                    SglVal = ImpellerData * 100
                     ChangeSingleValue(ChangeCode, NewSingleParam, SglVal, ERR_NUM)
                     If ERR_NUM = ChangeObjErrorEnum.chngerrNone Then
                         If SglVal > 0 Then
@@ -420,13 +420,13 @@ Partial Friend Class Pump
                     Else
                         If SubmergedPumpSurfaceType = SubmergedPumpSurfaceTypeEnum.SurfaceConditions Then
                             If IsUnitsInFamily(6, NewUnitsParam) = False Then
-                                SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
+                                If Not IsNothing(SetInfo) Then SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
                             Else
                                 SubmergedPumpPressureUnits = NewUnitsParam
                             End If
                         Else
                             If IsUnitsInFamily(0, NewUnitsParam) = False Then
-                                SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
+                                If Not IsNothing(SetInfo) Then SetInfo.ParamInfo.ParamError = "The given units are incompatible with the target parameter. The value will be set but the units will remain set to the given object's current units."
                             Else
                                 SubmergedPumpPressureUnits = NewUnitsParam
                             End If
