@@ -220,22 +220,22 @@ Friend Class PumpConfig
         ReturnString.Append("," & CDecimalWrite(ToSTR(MaxGraphX)))
         ReturnString.Append("," & CDecimalWrite(ToSTR(CurveFitType)))
         ReturnString.Append("," & CDecimalWrite(ToSTR(NumCurveFitConsts)))
-        ' Exactly NumCurveFitConsts values follow the count, which is how ParseData knows how many
+        ' Exactly Abs(NumCurveFitConsts) values follow the count, which is how ParseData knows how many
         ' to read back. With the default count of 5 this writes ",5" followed by five constants.
-        For i = 0 To NumCurveFitConsts - 1
+        For i = 0 To Math.Abs(NumCurveFitConsts) - 1
             ReturnString.Append("," & CDecimalWrite(mvarCurveFitConstant(i).ToString))
         Next i
         ReturnString.Append("," & RemoveFluidComma(RawDataFileName, "", True))
         ReturnString.Append("," & CDecimalWrite(ToSTR(NPSHCurveFitType)))
         ReturnString.Append("," & ToSTR(NumNPSHCurveFitConsts))
-        For i = 0 To NumNPSHCurveFitConsts - 1
+        For i = 0 To Math.Abs(NumNPSHCurveFitConsts) - 1
             ReturnString.Append("," & CDecimalWrite(ToSTR(mvarNPSHCurveFitConstant(i))))
         Next i
         ReturnString.Append("," & CDecimalWrite(ToSTR(NPSHAffinityExponent)))
         ReturnString.Append("," & CDecimalWrite(ToSTR(NPSHMinAllowable)))
         ReturnString.Append("," & CDecimalWrite(ToSTR(EffCurveFitType)))
         ReturnString.Append("," & CDecimalWrite(ToSTR(NumEffCurveFitConsts)))
-        For i = 0 To NumEffCurveFitConsts - 1
+        For i = 0 To Math.Abs(NumEffCurveFitConsts) - 1
             ReturnString.Append("," & CDecimalWrite(ToSTR(mvarEffCurveFitConstant(i))))
         Next i
         ReturnString.Append("," & CDecimalWrite(ToSTR(RunoutFlowType)))
