@@ -134,12 +134,12 @@ Partial Friend Class PumpSuggestForm
 						' (NextChar 16).
 						NextChar = InsertionLine.IndexOf(">", CharTemp + 1)
 						If (NextChar < LastChar - 1) And (NextChar >= 0) Then
-							If (InsertionLine.Substring(NextChar + 2, 1) = "<") And (InsertionLine.Substring(NextChar + 3, 1) <> "/") Then
+							If (NextChar + 3 < LastChar) AndAlso (InsertionLine.Substring(NextChar + 2, 1) = "<") AndAlso (InsertionLine.Substring(NextChar + 3, 1) <> "/") Then
 								NextChar = NextChar + 1
 							Else
 								If (InsertionLine.Substring(CharTemp, 2) = "</") Then
 									NextChar = NextChar + 1
-								ElseIf (InsertionLine.Substring(NextChar, 2) = "/>") Then 
+								ElseIf (InsertionLine.Substring(NextChar - 1, 2) = "/>") Then 
 									NextChar = NextChar + 1
 								Else
 									NextChar = InsertionLine.IndexOf("</", NextChar)
