@@ -337,17 +337,20 @@ Partial Friend Class PumpSuggestForm
                 'Custom DB is always open and includes ALL layers
                 CustFileNum = FreeFile()
                 FileOpen(CustFileNum, .TempSourceDBObj.FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
-                ' DBPumpCount records the count before this file is read, so only pumps this file
-                ' appends get set up below.
-                DBPumpCount = .NumTempPumps
-                CurrentEnumTypeHeader = AllJctTypeObj.GetCustomHeader(17)
-                FindHeading(CustFileNum, CurrentEnumTypeHeader, CustomDataColNum, False, False)        'Start search from beginning of file
-                ' Pumps are read only when FindHeading leaves CustomDataColNum at 0. Otherwise the
-                ' loop below runs over no new pumps.
-                If CustomDataColNum = 0 Then
-                    ReadCustCompTypeFromFile(CustFileNum, CustomDataLayerNumber, 17, .TempPump, .NumTempPumps)
-                End If
-                FileClose(CustFileNum)
+                Try
+                    ' DBPumpCount records the count before this file is read, so only pumps this file
+                    ' appends get set up below.
+                    DBPumpCount = .NumTempPumps
+                    CurrentEnumTypeHeader = AllJctTypeObj.GetCustomHeader(17)
+                    FindHeading(CustFileNum, CurrentEnumTypeHeader, CustomDataColNum, False, False)        'Start search from beginning of file
+                    ' Pumps are read only when FindHeading leaves CustomDataColNum at 0. Otherwise the
+                    ' loop below runs over no new pumps.
+                    If CustomDataColNum = 0 Then
+                        ReadCustCompTypeFromFile(CustFileNum, CustomDataLayerNumber, 17, .TempPump, .NumTempPumps)
+                    End If
+                Finally
+                    FileClose(CustFileNum)
+                End Try
                 For I = DBPumpCount + 1 To .NumTempPumps
                     .TempPump(I).SetUpCustomData(CustomDataColNum, "")
                     ' Only curve-type pumps go into the suggestion list. Other pump types are
@@ -361,13 +364,16 @@ Partial Friend Class PumpSuggestForm
                 'Custom DB is always open and includes ALL layers
                 CustFileNum = FreeFile()
                 FileOpen(CustFileNum, .TempSourceDBObj.FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
-                DBPumpCount = .NumTempPumps
-                CurrentEnumTypeHeader = AllJctTypeObj.GetCustomHeader(17)
-                FindHeading(CustFileNum, CurrentEnumTypeHeader, CustomDataColNum, False, False)        'Start search from beginning of file
-                If CustomDataColNum = 0 Then
-                    ReadCustCompTypeFromFile(CustFileNum, CustomDataLayerNumber, 17, .TempPump, .NumTempPumps)
-                End If
-                FileClose(CustFileNum)
+                Try
+                    DBPumpCount = .NumTempPumps
+                    CurrentEnumTypeHeader = AllJctTypeObj.GetCustomHeader(17)
+                    FindHeading(CustFileNum, CurrentEnumTypeHeader, CustomDataColNum, False, False)        'Start search from beginning of file
+                    If CustomDataColNum = 0 Then
+                        ReadCustCompTypeFromFile(CustFileNum, CustomDataLayerNumber, 17, .TempPump, .NumTempPumps)
+                    End If
+                Finally
+                    FileClose(CustFileNum)
+                End Try
                 For I = DBPumpCount + 1 To .NumTempPumps
                     ' Pumps from an external or user-picked file are tagged with source 3 and keep
                     ' the file name. Local and connected pumps get an empty name.
@@ -386,13 +392,16 @@ Partial Friend Class PumpSuggestForm
                         ComponentData.DatabaseObj(CustomDataLayerNumber).IsDBFieldConnected(2) Then
                         CustFileNum = FreeFile()
                         FileOpen(CustFileNum, ComponentData.DatabaseObj(CustomDataLayerNumber).FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
-                        DBPumpCount = .NumTempPumps
-                        CurrentEnumTypeHeader = AllJctTypeObj.GetCustomHeader(17)
-                        FindHeading(CustFileNum, CurrentEnumTypeHeader, CustomDataColNum, False, False)        'Start search from beginning of file
-                        If CustomDataColNum = 0 Then
-                            ReadCustCompTypeFromFile(CustFileNum, CustomDataLayerNumber, 17, .TempPump, .NumTempPumps)
-                        End If
-                        FileClose(CustFileNum)
+                        Try
+                            DBPumpCount = .NumTempPumps
+                            CurrentEnumTypeHeader = AllJctTypeObj.GetCustomHeader(17)
+                            FindHeading(CustFileNum, CurrentEnumTypeHeader, CustomDataColNum, False, False)        'Start search from beginning of file
+                            If CustomDataColNum = 0 Then
+                                ReadCustCompTypeFromFile(CustFileNum, CustomDataLayerNumber, 17, .TempPump, .NumTempPumps)
+                            End If
+                        Finally
+                            FileClose(CustFileNum)
+                        End Try
                         For I = DBPumpCount + 1 To .NumTempPumps
                             .TempPump(I).SetUpCustomData(CustomDataColNum, "")
                             If .TempPump(I).InternalJctObj.PumpType = PumpTypeEnum.PumpTypeCurve Then
@@ -406,13 +415,16 @@ Partial Friend Class PumpSuggestForm
                 For CustomDataLayerNumber = 1 To .NumEngDBs
                     CustFileNum = FreeFile()
                     FileOpen(CustFileNum, .EngDBFilename(CustomDataLayerNumber), OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
-                    DBPumpCount = .NumTempPumps
-                    CurrentEnumTypeHeader = AllJctTypeObj.GetCustomHeader(17)
-                    FindHeading(CustFileNum, CurrentEnumTypeHeader, CustomDataColNum, False, False)        'Start search from beginning of file
-                    If CustomDataColNum = 0 Then
-                        ReadCustCompTypeFromFile(CustFileNum, CustomDataLayerNumber, 17, .TempPump, .NumTempPumps)
-                    End If
-                    FileClose(CustFileNum)
+                    Try
+                        DBPumpCount = .NumTempPumps
+                        CurrentEnumTypeHeader = AllJctTypeObj.GetCustomHeader(17)
+                        FindHeading(CustFileNum, CurrentEnumTypeHeader, CustomDataColNum, False, False)        'Start search from beginning of file
+                        If CustomDataColNum = 0 Then
+                            ReadCustCompTypeFromFile(CustFileNum, CustomDataLayerNumber, 17, .TempPump, .NumTempPumps)
+                        End If
+                    Finally
+                        FileClose(CustFileNum)
+                    End Try
                     For I = DBPumpCount + 1 To .NumTempPumps
                         .TempPump(I).SetUpCustomData(CustomDataColNum, .EngDBFilename(CustomDataLayerNumber))
                         If .TempPump(I).InternalJctObj.PumpType = PumpTypeEnum.PumpTypeCurve Then
