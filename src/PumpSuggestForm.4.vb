@@ -252,7 +252,7 @@ Partial Friend Class PumpSuggestForm
 
         ' DataFileLine is read 1-based, up to NumDataFileLines inclusive.
         i = 1
-        CurveDataIndex = -1
+        CurveDataIndex = 0
         NumberOfPoints = 0
         InterpolateCurve = True
         CurveDataFound = False
