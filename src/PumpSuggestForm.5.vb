@@ -129,13 +129,20 @@ Partial Friend Class PumpSuggestForm
         TempPump(NumTempPumps).CustomName = PumpModel
 
         With TempPump(NumTempPumps).RawDataSet(1)
-			' All three Y groups are filled using the head curve's point count.
+			' Each Y group is filled using its own curve's point count.
 			For i = 0 To NumHeadCurveFitConsts - 1
-				
 				.AddXYData(TempFluxRate(i), TempHead(i), 1, -3, False)
-				.AddXYData(TempFluxRate2(i), TempNPSH(i), 2, -3, False)
-				.AddXYData(TempEffFluxRate(i), TempEff(i), 3, -3, False)
 			Next 
+			If HasNPSH Then
+				For i = 0 To NumNPSHCurveFitConsts - 1
+					.AddXYData(TempFluxRate2(i), TempNPSH(i), 2, -3, False)
+				Next 
+			End If
+			If HasEff Then
+				For i = 0 To NumEffCurveFitConsts - 1
+					.AddXYData(TempEffFluxRate(i), TempEff(i), 3, -3, False)
+				Next 
+			End If
 			
 			.XUnits = ComponentData.ParameterData.PreferredUnits(MapParamEnum.VolumeFlow)
 			.YUnits(1) = ComponentData.ParameterData.PreferredUnits(MapParamEnum.Head)
@@ -222,6 +229,7 @@ Partial Friend Class PumpSuggestForm
 			ItemString = DataFileLine(LineCount)
 			BeginTagPos = ItemString.IndexOf("<")
 			EndTagPos = ItemString.IndexOf(">") + 1
+			If BeginTagPos < 0 Or EndTagPos <= BeginTagPos Then Continue For
             ' ValueString is the first tag on the line including its angle brackets, so the
             ' heading fields must include the brackets to match.
             ValueString = ItemString.Substring(BeginTagPos, EndTagPos - BeginTagPos)
