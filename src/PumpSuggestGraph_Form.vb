@@ -315,6 +315,7 @@ End Sub
         If LocalConfig.EfficiencyDataExists Then
             Select Case LocalConfig.EffCurveFitType
                 Case 1  'Curve fit
+                    ReDim a(LocalConfig.NumEffCurveFitConsts - 1)
                     For IIC = 0 To LocalConfig.NumEffCurveFitConsts - 1
                         ' Same rescaling as for the head curve, with the power factor in place of
                         ' the pressure factor.
@@ -411,14 +412,14 @@ End Sub
 
                 .Legend.Visibility = DevExpress.Utils.DefaultBoolean.True
                 .Series(0).Name = PressureParameterText(LocalPump.PressureType, 0, 1, False)
-                .Series(0).Name = EfficiencyParameterText(LocalPump.PowerType, 1)
+                .Series(.Series.Count - 1).Name = EfficiencyParameterText(LocalPump.PowerType, 1)
             End If
         End With
     End Sub
 
     ''' <summary>
-    ''' Reads series 0 only, so it must run after the head curve is drawn. With fewer than two
-    ''' points the loop does not run and 0 is returned.
+    ''' Reads series 0 only, so it must run after the head curve is drawn. With no points the
+    ''' loop does not run and 0 is returned.
     ''' </summary>
     Private Function MaxHeadInGraph() As Single
         Dim I As Integer
@@ -427,7 +428,7 @@ End Sub
 
         With GRA_Curve
             TempSer = .Series.Item(0)
-            For I = 1 To TempSer.Points.Count - 1
+            For I = 0 To TempSer.Points.Count - 1
                 If TempSer.Points(I).Values(0) > MaxHeadInGraph Then MaxHeadInGraph = TempSer.Points(I).Values(0)
             Next
         End With
