@@ -135,9 +135,10 @@ Partial Friend Class Pump_Form
             If .FlowUnits = "None" Then .FlowUnits = GetPreferredFlowUnits(InputFlowType)
             InputFlowUnitString = .FlowUnits 'Units of Pump Curve MAX X-Axis
             InputPressUnitString = .PressureUnits
-            ' InputPressUnitString was read at 118, before this substitution, so it can still
-            ' hold "None". The grid section checks it again at 481.
+            ' InputPressUnitString is read again after this substitution, so it holds the
+            ' preferred units. The grid section checks it again at 481.
             If .PressureUnits = "None" Then .PressureUnits = GetPreferredPressureUnits(InputPressType, True)
+            InputPressUnitString = .PressureUnits
             InputPowerType = .PowerType
             PumpEffParamString = EfficiencyParameterText(.PowerType, 0)
             ' Power type 0 uses preferred unit slot 22 and type 1 uses slot 9, matching 300
@@ -207,6 +208,10 @@ Partial Friend Class Pump_Form
                     End If
                 End If
             End If
+            If (DisplayFlag = 2) And (.CurrentConfig > 0) Then
+                curvefittype = .PumpConfig(.CurrentConfig).CurveFitType
+                If (HasEfficiencyTempConfigs = True) And Not (HasTempConfigs) Then curvefittype = .PumpConfig(.CurrentConfig).EffCurveFitType
+            End If
             If .CurrentConfig > 0 Then
                 If (FRM_ImpellerRatio.AFTCheckBox.Checked) Then
                     If (OPT_ImpellerRatio_RatioAsPercent.Checked) Then
@@ -225,7 +230,7 @@ Partial Friend Class Pump_Form
                 ' method assigns LimitPressRange, so it stays False unless one of these calls
                 ' sets it, and it gates the NPSHR styling at 402.
                 If HasTempConfigs Then
-                    .AdjustRawDataForPumpFormPlot(DWData, DWDataNew, LimitPressRange, HasEfficiencyTempConfigs, speedRatio, impellerDiaRatio, .PumpCH, .PumpCQ, .PumpCE, .PumpConfig(.CurrentConfig).NPSHAffinityExponent)
+                    If Not (DWData Is Nothing) Then .AdjustRawDataForPumpFormPlot(DWData, DWDataNew, LimitPressRange, HasEfficiencyTempConfigs, speedRatio, impellerDiaRatio, .PumpCH, .PumpCQ, .PumpCE, .PumpConfig(.CurrentConfig).NPSHAffinityExponent)
                 Else
                     .AdjustCurveFitsForPumpData(.PumpConfig(.CurrentConfig), itempconfig, LimitPressRange, HasEfficiencyTempConfigs, speedRatio, impellerDiaRatio, .PumpCH, .PumpCQ, .PumpCE, .PumpConfig(.CurrentConfig).NPSHAffinityExponent)
                 End If
@@ -322,7 +327,7 @@ Partial Friend Class Pump_Form
                         End If
                         NumPlotPts = ParameterData.MaxDataPointsInTablesThisModel + 1
                         If HasTempConfigs Then
-                            If (DWData.YDataExists(1)) Then
+                            If (Not (DWData Is Nothing)) AndAlso (DWData.YDataExists(1)) Then
                                 ' Efficiency uses Y column 2. The head graph uses column j +
                                 ' 1, which is 1.
                                 If j = 2 Then
