@@ -348,6 +348,7 @@ Partial Friend Class Pump_Form
         ' so the handler is called directly to make sure the text box is disabled.
         OPT_EffDerating_EffSameAsHead_CheckedChanged(OPT_EffDerating_EffSameAsHead, New System.EventArgs)
         LBL_4CMViscosityCorrectionNote.Visible = False
+        BTN_Help_4CMEfficiencyDerating.Visible = False
       Case GlobalDeclarations.SlurryDerateMethodEnum.SlurryDerateMethodHI
         EnableControlsInContainer(Me, FRM_DeratingData, True, True, False)
         EnableControlsInContainer(Me, FRM_UserDeratingFactors, False, False, True)
@@ -420,6 +421,7 @@ Partial Friend Class Pump_Form
         EnableControlsInContainer(Me, FRM_EffDerating, False, False, True)
         EnableControlsInContainer(Me, FRM_UserDeratingFactors, True, True, False)
         LBL_4CMViscosityCorrectionNote.Visible = False
+        BTN_Help_4CMEfficiencyDerating.Visible = False
     End Select
     ToggleHighlightTwice()
 
