@@ -505,7 +505,6 @@ Partial Friend Class Pump_Form
 
         FRM_InterstageBleedFlow.AFTChecked = False
 
-        FRM_PumpSizing.Text = "Positive Displacement Pump"
         ' Type and fixed-condition options are cleared first. The volumetric-flow type is then
         ' re-selected only for user changes, so a loaded model keeps its saved type.
         ClearOptions(FRM_Type)
@@ -515,6 +514,8 @@ Partial Friend Class Pump_Form
         FRM_CompressionThermodynamics.Visible = True
 
         UpdateLabelText()
+
+        FRM_PumpSizing.Text = "Positive Displacement Pump"
 
         EnableControlsInContainer(Me, Me.FRM_Speed, False, False, True)
         LBL_Speed.Enabled = False
