@@ -422,7 +422,7 @@ Partial Friend Class Pump_Form
 
         ElseIf OPT_Category_PD.Checked = True Then
             If OPT_ReciprocatingCompressor.Checked = True Then
-                If Not String.IsNullOrEmpty(TXT_AssignedFlowPressure.Text) Then
+                If Not String.IsNullOrEmpty(TXT_RecipPressureRatio.Text) Then
                     printString.Append("\par " & " " & " " & " The compressor will operate with a fixed stagnation pressure ratio of " + TXT_RecipPressureRatio.Text + ":1 for the steady state.")
 
                 End If
@@ -527,7 +527,7 @@ Partial Friend Class Pump_Form
             blOptional = True
         ElseIf OPT_MultiplePumps_Series.Checked = True Then
             printString.Append("\par " & " " & " " & " " & CMB_NumPumps.SelectedItem.ToString() & " compressor(s) will be simulated in series.")
-            blOptional = False
+            blOptional = True
         End If
 
         ' Only a design factor that differs from 1 is reported.
@@ -659,7 +659,7 @@ Partial Friend Class Pump_Form
             result = False
         Else
             If Not String.IsNullOrEmpty(TXT_Inert_PumpSpeed.Text) Then
-                If Not IsNumeric(CommonNumbers.CSingle(TXT_Inert_PumpSpeed.Text, False, False)) Then
+                If Not IsNumeric(TXT_Inert_PumpSpeed.Text) Then
                     result = False
                 End If
             Else
@@ -766,7 +766,7 @@ Partial Friend Class Pump_Form
                     animStepRot += 1
                 End If
             Else
-                animStepRot = animStepRot + 2
+                animStepRot = (animStepRot + 2) Mod 20
             End If
             If animStepRot = 20 Then animStepRot = 0
 
