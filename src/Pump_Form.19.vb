@@ -178,6 +178,7 @@ Partial Class Pump_Form
                     ' too.
                     Dim frontLayer As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
                     DrawPumpDiagramComponent(frontLayer, pumpDiagramItem.pumpDiagramImpeller, submerged, False) 'draw impeller offset
+                    frontLayer.Dispose()
                     DrawPumpDiagramComponent(g, pumpDiagramItem.pumpDiagramImpellerCover, submerged, False) 'draw alpha layer over impeller as it doesn't have transparency
                 End If
             End If
@@ -219,6 +220,7 @@ Partial Class Pump_Form
         If OPT_Category_PAT.Checked = True Then
             Dim frontLayer As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
             DrawPumpDiagramComponent(frontLayer, pumpDiagramItem.pumpDiagramImpeller, False, False) 'draw impeller offset
+            frontLayer.Dispose()
             DrawPumpDiagramComponent(g, pumpDiagramItem.pumpDiagramImpellerCover, False, False) 'draw alpha layer over impeller as it doesn't have transparency
 
             DrawPumpDiagramComponent(g, pumpDiagramItem.pumpDiagramFlowBack, False, False)
@@ -320,9 +322,15 @@ Partial Class Pump_Form
             DrawPumpDiagramComponent(frontGraphic, pumpDiagramItem.pumpDiagramValve, submerged, False)
         End If
 
+        frontGraphic.Dispose()
+        g.Dispose()
+        refGraphics.Dispose()
+
         IMG_Diagram.Image = bmp
 
+        Dim oldRef As Image = IMG_DiagramReference.Image
         IMG_DiagramReference.Image = refTemp
+        If oldRef IsNot Nothing AndAlso oldRef IsNot reference Then oldRef.Dispose()
 
     End Sub
 
@@ -437,7 +445,11 @@ Partial Class Pump_Form
             Case pumpDiagramItem.pumpDiagramImpellerCover
                 ' The cover is skipped for the submerged or tank-preview layout, matching the
                 ' caller's own check.
-                If Submerged = False And hoverTank = False Then g.DrawImage(New Bitmap(My.Resources.pmpfrm_diagramImpellerCover), New Point(0, 0))
+                If Submerged = False And hoverTank = False Then
+                    Using cover As Bitmap = My.Resources.pmpfrm_diagramImpellerCover
+                        g.DrawImage(cover, New Point(0, 0))
+                    End Using
+                End If
             Case pumpDiagramItem.pumpDiagramFlowForward 'straight arrow
             Case pumpDiagramItem.pumpDiagramFlowBack
             Case pumpDiagramItem.pumPDiagramFlowBoth
