@@ -403,6 +403,10 @@ Partial Friend Class Pump_Form
                             BEPFlowGPM = .BEP_Flow * GetConversionFactor(4, .FlowUnits, "gal/min")
                         Case 1
                             If SystemData.VariableProperties = VariablePropertiesEnum.PropertiesVariable Then
+                                If FormJctObj.GetUpstreamPipeIndex(False) <= 0 Then
+                                    ShowMessage("An upstream pipe must be attached to this pump junction in order to select a four quadrant model with performance curves using mass flow rate.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
+                                    Return Nothing
+                                End If
                                 With PipeObj(FormJctObj.GetUpstreamPipeIndex(False))
                                     FluidDensityLbmFt3 = .FluidDensity * GetConversionFactor(8, .FluidDensityUnits, "lbm/ft3")
                                 End With
@@ -551,7 +555,7 @@ Partial Friend Class Pump_Form
                 If Convert.ToDouble(OutputValues(1)) < 1 Then
                     TRK_4QOP.Value = CInt(Floor(TRK_4QOP.Maximum / 2))
                 Else
-                    TRK_4QOP.Value = CInt(FormatNumber(OutputValues(1), 2))
+                    TRK_4QOP.Value = Min(CInt(FormatNumber(OutputValues(1), 2)), TRK_4QOP.Maximum)
                 End If
                 ' Clearing the flag means the slider is taken from the output only on the first
                 ' call. Later calls keep the user's position.
