@@ -184,7 +184,10 @@ Partial Class Pump_Form
                 graphicsObj.RotateTransform(CSng(rotationDegree * 3))
                 graphicsObj.TranslateTransform(-CenterX, -CenterY)
                 graphicsObj.DrawEllipse(Penvar, arrTail)
+                graphicsObj.TranslateTransform(CenterX, CenterY)
                 graphicsObj.RotateTransform(CSng(rotationDegree * -3))
+                graphicsObj.TranslateTransform(-CenterX, -CenterY)
+                Penvar.Dispose()
             End If
         End Sub
     End Class
@@ -496,22 +499,33 @@ Partial Class Pump_Form
             Exit Sub
         End If
 
-        Dim strokeDistance_Feet As Single = CSng(TXT_Stroke.Text) *
+        Dim strokeValue As Single
+        Dim rodLengthValue As Single
+        Dim pressureRiseValue As Single
+        Dim clearanceValue As Single
+        If Not (Single.TryParse(TXT_Stroke.Text, strokeValue) AndAlso
+                Single.TryParse(TXT_RodLength.Text, rodLengthValue) AndAlso
+                Single.TryParse(TXT_PressureRise_EstTiming.Text, pressureRiseValue) AndAlso
+                Single.TryParse(TXT_Clearance_EstTiming.Text, clearanceValue)) Then
+            Exit Sub
+        End If
+
+        Dim strokeDistance_Feet As Single = strokeValue *
                                             Convert_To_Feet(CMB_StrokeUnits.Text)
         ' The crank radius is half the stroke, so a 1 ft stroke gives a 0.5 ft radius.
         Dim crankRadius_Feet As Single = CSng(0.5 * strokeDistance_Feet)
         If crankRadius_Feet <= 0.0 Then Exit Sub
 
-        Dim rodLength_Feet As Single = CSng(TXT_RodLength.Text) *
+        Dim rodLength_Feet As Single = rodLengthValue *
                                        Convert_To_Feet(CMB_RodLengthUnits.Text)
         If rodLength_Feet <= 0.0 Then Exit Sub
 
         Dim deltaPressureMax_psia As Single = ConvertPressure(
-            CSng(TXT_PressureRise_EstTiming.Text),
+            pressureRiseValue,
             CStr(CMB_PressureRiseUnits_EstTiming.Text), "psia", -1)
         If deltaPressureMax_psia <= 0.0 Then Exit Sub
 
-        Dim effectiveCylinderClearance As Single = CSng(TXT_Clearance_EstTiming.Text)
+        Dim effectiveCylinderClearance As Single = clearanceValue
         If effectiveCylinderClearance <= 0.0 Then Exit Sub
 
         Dim fluidDensity_lbm_ft3 As Single
@@ -528,7 +542,7 @@ Partial Class Pump_Form
         If UnitsExist(SystemData.BulkModulusUnits) Then
             fluidBulkModulus_psia = ConvertPressure(
                 SystemData.BulkModulus,
-                SystemData.BulkModulusUnits, "", -1)
+                SystemData.BulkModulusUnits, "psia", -1)
         Else
             Exit Sub
         End If
