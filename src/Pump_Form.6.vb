@@ -299,7 +299,7 @@ Partial Friend Class Pump_Form
                         If .ImpellerDia < 0 Or UnitsExist(.ImpellerDiaUnits) = False Then
                             ConfigName = "Unspecified Dia."
                         Else
-                            ConfigName = ToSTR(.ImpellerDia) & " " & .ImpellerDiaUnits.Trim
+                            ConfigName = ToSTR(.ImpellerDia) & " " & GetCustomDisplayUnit(UnitTypeEnum.UNITS_Length, .ImpellerDiaUnits.Trim)
                         End If
                     End If
                     DummyFlag = Change_ComboBox_ListIndex(CMB_PumpConfig_Impeller, ConfigName, False, False, False)
@@ -646,7 +646,7 @@ Partial Friend Class Pump_Form
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
             QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
-            LoadCustomData(CMB_CustomList, ComponentTypeEnum.DB_PumpCenTrifugal)
+            LoadCustomData(CMB_CustomList, ComponentTypeEnum.DB_Compressor)
             LoadFlag = False
             Exit Sub
         ElseIf CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then
