@@ -51,7 +51,7 @@ Partial Friend Class Pump_Form
                 Dim TmpHighlightColorBACK As System.Drawing.Color
                 If HighlightOn = True Then
                     TmpHighlightColor = GetHighlightColor
-                    TmpHighlightColorBACK = TmpHighlightColor
+                    TmpHighlightColorBACK = System.Drawing.SystemColors.Control
                     LBL_ConnectedPipe_Downstream.BackColor = TmpHighlightColor
                     ' For a submerged pump the upstream label is not highlighted. An indeterminate
                     ' check state leaves its colour as it was.
