@@ -83,8 +83,11 @@ Friend Class QuickGraph_Form
         Dim Graph As RENVEVIAGraph
         Graph = CType(Me.TabControl1.SelectedTabPage.Controls(0), RENVEVIAGraph)
         Graph.ExportToImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
+        ms.Position = 0
         Dim bm As Bitmap = CType(System.Drawing.Image.FromStream(ms), Bitmap)
         Clipboard.SetImage(bm)
+        bm.Dispose()
+        ms.Dispose()
     End Sub ' Copy to Clipboard
 
     Private Sub BTN_Print_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles BTN_Print.Click
@@ -241,7 +244,7 @@ Friend Class QuickGraph_Form
             If Not String.IsNullOrEmpty(ObjectText) Then
                 Me.TabControl1.TabPages.Item(Me.TabControl1.SelectedIndex).Text = ObjectText
                 .Titles.Item(0).Text = ObjectText
-                .Titles.Item(0).Visibility = False
+                .Titles.Item(0).Visibility = DevExpress.Utils.DefaultBoolean.False
                 Me.TabControl1.SelectedTabPage.Text = ObjectText
             Else
                 Me.TabControl1.TabPages.Item(Me.TabControl1.SelectedIndex).Text = "Graph 1"
@@ -267,7 +270,7 @@ Friend Class QuickGraph_Form
             If XMin = XMax Then
                 Dim IncValue As Single = 0
                 If XMax >= 1 Then
-                    IncValue = Math.Round(Math.Log10(XMax)) - 1
+                    IncValue = Math.Max(1, Math.Round(Math.Log10(XMax)) - 1)
                 ElseIf XMax > 0 Then
                     ' Counts the digits after the point. For 0.025 that is 3, which builds ".001"
                     ' as the step.
@@ -289,7 +292,7 @@ Friend Class QuickGraph_Form
             If YMin = YMax Then
                 Dim IncValue As Single = 0
                 If YMax >= 1 Then
-                    IncValue = Math.Round(Math.Log10(YMax)) - 1
+                    IncValue = Math.Max(1, Math.Round(Math.Log10(YMax)) - 1)
                 ElseIf YMax > 0 Then
                     Dim LengthOfString As Integer = YMax.ToString.Length - YMax.ToString.IndexOf(".") - 1
                     Dim NumberStr As String = "."
