@@ -224,7 +224,7 @@ Public Class RENVEVIACheckedListBox
       ' Removing from the last index down keeps the lower indices still to be removed pointing
       ' at the same entries, as long as the copied indices are in ascending order.
       For i As Integer = SelectedIDX.Length - 1 To 0 Step -1
-        Me.Items.RemoveAt(SelectedIDX(i))
+        RENVEVIAList.RemoveAt(SelectedIDX(i))
       Next i
       ' Reassigns the list as data source after the removals.
       BindEnd()
@@ -239,7 +239,7 @@ Public Class RENVEVIACheckedListBox
       Me.CheckedIndices.CopyTo(CheckedIDX, 0)
       ' The same reverse order applies to the checked indices.
       For i As Integer = CheckedIDX.Length - 1 To 0 Step -1
-        Me.Items.RemoveAt(CheckedIDX(i))
+        RENVEVIAList.RemoveAt(CheckedIDX(i))
       Next i
       BindEnd()
 
