@@ -159,10 +159,9 @@ ByRef xMax As Single, ByRef XMin As Single, ByRef NumPoints As Integer, Optional
         If NumPoints > 1000 Then NumPoints = 1000
         px = (xMax - XMin) / (NumPoints - 1)
         x = XMin
-        ' The loop runs NumPoints plus one times, and steps past xMax are clamped. Example: with 0
-        ' to 10 and 11 points, x reaches 11 on the last pass and is pinned to 10, so two points
-        ' sit at 10.
-        For i = 0 To NumPoints
+        ' The loop runs NumPoints times, and steps past xMax are clamped. Example: with 0 to 10
+        ' and 11 points, x runs from 0 to 10 in steps of 1.
+        For i = 0 To NumPoints - 1
             If x > xMax And xMax > 0 Then x = xMax
             ' A positive EndOfCurve stops the curve early, and every later sample is pinned at
             ' EndOfCurve.
@@ -596,10 +595,10 @@ ByRef xMax As Single, ByRef XMin As Single, ByRef NumPoints As Integer, Optional
         y2min = AxisY2.WholeRange.MinValue
         y2max = AxisY2.WholeRange.MaxValue
 
-        If Single.IsNaN(myX2) Then myX2 += 1
+        If Single.IsNaN(myX2) Then myX2 = myX1 + 1
         ' A NaN Y maximum is replaced by the minimum plus one so that the span is not zero.
         If Single.IsNaN(myY2) Then myY2 = myY1 + 1
-        If Single.IsNaN(y2max) Then y2max += 1
+        If Single.IsNaN(y2max) Then y2max = y2min + 1
 
         SetMinMaxVals(myX1, myX2, xt1, xt2)
         SetMinMaxVals(myY1, myY2, yt1, yt2)
