@@ -142,6 +142,7 @@ Partial Module AFTGraphFunctions
                     ElseIf Units_Mod.IsStdNormFlow(ParamInfo.YUnits) Then
                         'StdNormFLOW calcs unit mult
                         Dim UsePipeNumber As Integer
+                        Dim FlowMultiplier As Single
                         If UseJunctions Then
                             ' For a junction, the first listed pipe supplies the flow conversion.
                             ' Abs drops the sign stored with the pipe number.
@@ -153,18 +154,18 @@ Partial Module AFTGraphFunctions
 
                         If Units_Mod.IsStdMassFlowType(ParamInfo.YUnits) Then
                             Dim StdFlowValue As Single = TransOutFile.GetSingleValue(TransObjTypeEnum.TransObjTypePipe, ObjIndex, 177, 0, -1, "None", True, 0)
-                            ' This replaces Unit_Multiplier with a factor built from this pipe's
-                            ' transient output. Unit_Multiplier is also used in the ParamValue
-                            ' step above, so alerts handled after this one start from the replaced
+                            ' This factor is built from this pipe's transient output. It is kept
+                            ' apart from Unit_Multiplier, which is also used in the ParamValue
+                            ' step above, so alerts handled after this one start from the original
                             ' value.
-                            Unit_Multiplier = Convert_from_lbm_s(YUnit, -1, StdFlowValue, StdFlowValue)
+                            FlowMultiplier = Convert_from_lbm_s(YUnit, -1, StdFlowValue, StdFlowValue)
                         Else
                             'use normal actual flow
                             Dim ActFlowValue As Single = TransOutFile.GetSingleValue(TransObjTypeEnum.TransObjTypePipe, ObjIndex, 178, 0, -1, "None", True, 0)
-                            Unit_Multiplier = Convert_from_lbm_s(YUnit, -1, ActFlowValue, ActFlowValue)
+                            FlowMultiplier = Convert_from_lbm_s(YUnit, -1, ActFlowValue, ActFlowValue)
                         End If
 
-                        ParamValue = Unit_Multiplier * ParamValue
+                        ParamValue = FlowMultiplier * ParamValue
                     End If
 
                     ' Profile values must line up one-to-one with the profile's X points. Each
@@ -377,7 +378,7 @@ Partial Module AFTGraphFunctions
                     ulSectionNumberOrComputeSequence = TransOutFile.PipeNumComputeSec(FORMGraph.GraphGrTransObj.TransOutInfoPipes(ScenarioIndex)(PipeNum))
                 End If
                 'GraphTransientTankLevel
-                Dim Unmult_int As Single() = New Single(1) {}
+                Dim Unmult_int As Single() = New Single(DimArray) {}
                 ' The upper bound is DimArray, so indices 1 to DimArray used by the loop below are
                 ' valid. Index 0 is not read.
                 Dim Mult_int() As Single = New Single(DimArray) {}
@@ -396,7 +397,7 @@ Partial Module AFTGraphFunctions
                 For Index = 1 To NumVals
                     PlotPoint = True
                     ' Flow reversal points are plotted only above the special output flag
-                    ' threshold. Other points add a NaN X so the line breaks.
+                    ' threshold. Other points add a NaN X and Y so the line breaks.
                     If ParamInfo.ParameterID = 29 Then  'flow reversal returns 1 or -1
                         If Unmult_int(Index) > GetSpecialOutputFlags(0, True) Then
                             PlotPoint = True
@@ -436,6 +437,7 @@ Partial Module AFTGraphFunctions
                         YValues.Add(NewY)
                     Else
                         XValues.Add(Single.NaN) 'Add a gap
+                        YValues.Add(Single.NaN)
                     End If
                 Next
 
@@ -527,7 +529,7 @@ Partial Module AFTGraphFunctions
             Dim JunctionNum As Integer = JctObj(ulPW).Number
 
             'GraphTransientTankLevel
-            Dim Unmult_int As Single() = New Single(1) {}
+            Dim Unmult_int As Single() = New Single(DimArray) {}
             Dim Mult_int() As Single = New Single(DimArray) {}
             Dim PAmbientTransient As Single
             Dim ArrayLength As Integer
