@@ -139,7 +139,7 @@ Partial Module AFTGraphFunctions
                                     ' the cumulative length to the mirrored segment.
                                     If AddScenarioText Then
                                         If (SegPtr = 0) Then
-                                            labelPosition = StartLenWithOffset + TransOutFile.GetPipeInputValue(ArrowPipeNum, TransientOutputFile.PipeInputDataEnum.pipeinputLenTotFeet, 0) * XUnits
+                                            labelPosition = StartLenWithOffset
                                         Else
                                             labelPosition = StartLenWithOffset + (TransOutFile.GetPipeInputValue(ArrowPipeNum, TransientOutputFile.PipeInputDataEnum.pipeinputLenTotFeet, 0) - TransOutFile.GetPipeCumLengthToSeg(ArrowPipeNum, tmporentval)) * XUnits
                                         End If
