@@ -196,7 +196,7 @@ Partial Module AFTGraphFunctions
                             NewPointFound = True
                         Else
                             'CHeck if the X value is greater than the last Xpoint
-                            If TimeInstanceIndex(Timestep) >= NumAxPointsList(Timestep) Then
+                            If TimeInstanceIndex(Timestep) >= NumAxPointsList(Timestep) - 1 Then
                                 'YES the model point is greater than the last value
                                 Y = AxialPoints(Timestep)(1) ' Take this last value
                                 ' Past the last model point for this time step, the last value is
