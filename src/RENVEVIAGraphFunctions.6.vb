@@ -351,20 +351,20 @@ Partial Module AFTGraphFunctions
 
             ' With ShowCorrected the corrected series replaces the plain system series under the
             ' same name.
-            If Not ShowCorrected Then
+            If Not ShowCorrected AndAlso SystemSeries IsNot Nothing Then
                 With SystemSeries
                     .Name = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve")
                 End With
                 If SystemSeries.XData.Count > 0 Then SeriesList.Add(SystemSeries)
             End If
-            If ShowCorrected Then
+            If ShowCorrected AndAlso CorrectedSeries IsNot Nothing Then
                 With CorrectedSeries
                     .Name = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve")
                 End With
                 If CorrectedSeries.XData.Count > 0 Then SeriesList.Add(CorrectedSeries)
             End If
 
-            If ShowCorrection Then
+            If ShowCorrection AndAlso CorrectionSeries IsNot Nothing Then
                 With CorrectionSeries
                     ' Speed is shown only when it is not 1, e.g. 0.85 gives "@ 85%".
                     .Name = PumpTypeText & " Correction " & CommonStrings.AddParen("J" & GlobalDeclarations.JctObj(PumpJctIndex).Number.ToString & _
