@@ -229,7 +229,7 @@ Partial Module AFTGraphFunctions
 
                     AvgPressureAtMax = CommonNumbers.Maximum(Pressure, AvgPressureAtMax)
 
-                    If (Flow <= NotGreaterThanRunoutCorrected Or NotGreaterThanRunoutCorrected <= 0) Then
+                    If (Flow <= NotGreaterThanRunoutCorrected Or NotGreaterThanRunoutCorrected <= 0 Or Single.IsNaN(NotGreaterThanRunoutCorrected)) Then
                         HotPressure = Pressure
                         HotFlow = Flow
                         HotFlowCorrected = Flow
