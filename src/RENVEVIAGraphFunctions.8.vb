@@ -134,7 +134,7 @@ Partial Module AFTGraphFunctions
             GetPumpConversionFactors(Instruction, PumpWorkingDataByTag(PumpTag), PumpFlowFactor)
         Next PumpTag
 
-        RelationshipText = "Operating point for each pump:"
+        Instruction.CurveExplanation.Append(vbCr & "Operating point for each pump:")
         Dim flows(MaxJctIndex) As Double
         Dim pressures(MaxJctIndex) As Double
         Dim CurveFlowValues, CurveDPValues As Single
@@ -142,7 +142,7 @@ Partial Module AFTGraphFunctions
             ' Operating point for each pump
 
             WorkingData = PumpWorkingDataByTag(PumpTag)
-            RelationshipText &= vbCr & vbTab & JctObj(WorkingData.PumpIndex).NumberAndName(True, 1, True)
+            RelationshipText = vbTab & JctObj(WorkingData.PumpIndex).NumberAndName(True, 1, True)
 
             ' Clears the flows left from the previous pump before they are fetched again.
             ReDim flows(MaxJctIndex)
