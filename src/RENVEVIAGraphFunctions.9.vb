@@ -77,6 +77,16 @@ Partial Module AFTGraphFunctions
             Return OutStr
         End Function
 
+        Private Function AnyPlottedSeriesHasSolution() As Boolean
+            For Each Srs As AFTSeries In Series
+                If Not Srs.PlotSeries Then Continue For
+                For Each Val As Single In Srs.YData
+                    If Val > GetSpecialOutputFlags(4, False) Then Return True
+                Next
+            Next
+            Return False
+        End Function
+
         Friend Sub Plot(ByRef GraphForm As Graph_UC, Optional AnimationRedraw As Boolean = False, Optional MultiGraph As Boolean = False)
             Try
                 ReorderDesignAlertSeries()
@@ -99,7 +109,7 @@ Partial Module AFTGraphFunctions
                 End If
                 If Not String.IsNullOrEmpty(SeriesCheckAlert) Then
                     Dim DisplayLabel As New System.Windows.Forms.Label
-                    If Series.Count > 0 Then
+                    If AnyPlottedSeriesHasSolution() Then
                         DisplayLabel.Text = "The following series are not displayed, as they have no solution:" & vbCrLf & SeriesCheckAlert
                     Else
                         DisplayLabel.Text = "The specified graph has no solution for any of the selected objects. No graph can be displayed."
@@ -130,13 +140,13 @@ Partial Module AFTGraphFunctions
                 Dim Srs As New List(Of DevExpress.XtraCharts.Series)
                 For Each S As AFTSeries In Series
                     If Not S.PlotSeries Then Continue For
-                    Dim ChartSrs As DevExpress.XtraCharts.Series
+                    Dim ChartSrs As DevExpress.XtraCharts.Series = Nothing
                     If AnimationRedraw Then
                         For Each ChartSeries As DevExpress.XtraCharts.Series In Graph.Series
                             ' This key must match the ArgumentDataMember written further down for
                             ' the same series: name, then units, then "|", then scenario index.
                             ' Otherwise a redraw finds no chart series to refill.
-                            If ChartSeries.ArgumentDataMember = S.Name & AddParen(S.ParameterInfo.YUnits, False) & "|" & S.ScenarioIndex Then
+                            If S.ParameterInfo IsNot Nothing AndAlso ChartSeries.ArgumentDataMember = S.Name & AddParen(S.ParameterInfo.YUnits, False) & "|" & S.ScenarioIndex Then
                                 ChartSrs = ChartSeries
                                 ChartSrs.Points.Clear()
                                 Exit For
@@ -282,7 +292,7 @@ Partial Module AFTGraphFunctions
                 Dim Srs As New List(Of DevExpress.XtraCharts.Series)
                 For Each S As AFTSeries In Series
                     If Not S.PlotSeries Then Continue For
-                    Dim ChartSrs As DevExpress.XtraCharts.Series
+                    Dim ChartSrs As DevExpress.XtraCharts.Series = Nothing
                     If AnimationRedraw Then
                         For Each ChartSeries As DevExpress.XtraCharts.Series In Graph.Series
                             If ChartSeries.ArgumentDataMember = S.Name & AddParen(S.ParameterInfo.YUnits, False) & "|" & S.ScenarioIndex Then
@@ -403,10 +413,10 @@ Partial Module AFTGraphFunctions
                     ' Assumes the instruction is an RENVEVIAGraphInstruction_Standard. More than
                     ' one scenario means names carry a scenario prefix.
                     If DirectCast(GraphInstruction, AFTGraphInstruction_Standard).TimeStepRangeByScenario.Count > 1 Then
-                        ' Takes the name up to two characters before the last "-", so "Case A -
-                        ' Flow" gives "Case A". Names must contain a "-" here. Without one, the
-                        ' length is negative and Substring throws.
-                        Scenario = S.Name.Substring(0, S.Name.LastIndexOf("-") - 1)
+                        ' Takes the name up to two characters before the last "-" outside
+                        ' "Steady-State", so "Case A - Flow" gives "Case A". Names must contain
+                        ' such a "-" here. Without one, the length is negative and Substring throws.
+                        Scenario = S.Name.Substring(0, S.Name.Replace("Steady-State", "Steady State").LastIndexOf("-") - 1)
                     Else
                         Scenario = "OnlyScenario"
                     End If
