@@ -30,8 +30,8 @@ Imports Northwoods.Go
 
         ' Snapshot the selection only when Ctrl is held. DoMouseMove re-adds it, and DoMouseUp
         ' toggles against it.
+        selobj.Clear()
         If My.Computer.Keyboard.CtrlKeyDown Then
-            selobj.Clear()
             For Each o As GoObject In Me.Selection
                 selobj.Add(o)
             Next
