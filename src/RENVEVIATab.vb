@@ -140,7 +140,14 @@ Public Class RENVEVIATabPage
 
 		End Set
 	End Property
-	Public Property Enabled As Boolean = True
+	Public Property Enabled As Boolean
+		Get
+			Return MyBase.PageEnabled
+		End Get
+		Set(value As Boolean)
+			MyBase.PageEnabled = value
+		End Set
+	End Property
 	Protected Overrides Sub Dispose(disposing As Boolean)
 		'Do not allow Dispose, otherwise we lose the parent tabcontrol
 
