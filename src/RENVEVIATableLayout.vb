@@ -196,7 +196,7 @@ Public Class RENVEVIATableLayout
     Dim Column2 As ColumnStyle = ColumnStyles(1)
     ' Dragging keeps the divider at least 10 px from either edge. Example at width 300: X 5 gives
     ' 10/290, and X 295 gives 290/10.
-    If e.Button = Windows.Forms.MouseButtons.Left Then
+    If e.Button = Windows.Forms.MouseButtons.Left AndAlso Not StartSplit.IsEmpty Then
 		If e.X < 10 Then
 			Column1.Width = 10
 			Column2.Width = Me.Width - 10
@@ -221,7 +221,7 @@ Public Class RENVEVIATableLayout
   Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
     MyBase.OnMouseDown(e)
     ' if grabbing the splitter, get the start position
-    If Me.Cursor = Cursors.VSplit Then StartSplit = e.Location
+    If Me.Cursor = Cursors.VSplit Then StartSplit = e.Location Else StartSplit = Drawing.Point.Empty
   End Sub
 End Class
 
@@ -240,6 +240,7 @@ Public Class RENVEVIATableLayoutDropDown
 	Public Property RENVEVIADisplayAllItems As Boolean = False
 	Public Event Collapse(collapsed As Boolean)
 	Private mCollapse As Boolean = True
+	Private mButtonFont As Drawing.Font
 	Friend Property RENVEVIACollapse As Boolean
 		Get
 			Return mCollapse
@@ -384,7 +385,16 @@ Public Class RENVEVIATableLayoutDropDown
 		RENVEVIACollapseButton.Width = 16
 		RENVEVIACollapseButton.Padding = New Windows.Forms.Padding(0, 4, 0, 0)
 		' The font is rebuilt from the label's font on every pass, so it follows font changes.
-		RENVEVIACollapseButton.Font = New Drawing.Font(MyBase.Font, Drawing.FontStyle.Bold)
+		' An equal font is not taken by the button, so it is dropped and the one in use is kept.
+		Dim newFont As New Drawing.Font(MyBase.Font, Drawing.FontStyle.Bold)
+		If newFont.Equals(mButtonFont) Then
+			newFont.Dispose()
+		Else
+			Dim oldFont As Drawing.Font = mButtonFont
+			mButtonFont = newFont
+			RENVEVIACollapseButton.Font = mButtonFont
+			If oldFont IsNot Nothing Then oldFont.Dispose()
+		End If
 		RENVEVIACollapseButton.Dock = DockStyle.Right
 	End Sub
 	Private Sub ButtonClick(sender As Object, e As EventArgs)
