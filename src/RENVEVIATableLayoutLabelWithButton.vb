@@ -58,7 +58,7 @@ Public Class RENVEVIATableLayoutLabelWithButton
                 RENVEVIACollapseButton.Text = "-"
                 If RENVEVIACollapseControlLeft IsNot Nothing Then RENVEVIACollapseControlLeft.Visible = True
                 If RENVEVIACollapseControlRight IsNot Nothing Then RENVEVIACollapseControlRight.Visible = True
-                Text = RENVEVIAExpandText
+                UpdateText()
             End If
             ' Exceptions from relayout are swallowed; the new state and visibility are already
             ' applied at this point.
@@ -88,12 +88,22 @@ Public Class RENVEVIATableLayoutLabelWithButton
         End Try
     End Sub
 
+    Private mButtonFont As Font
     Protected Overrides Sub OnLayout(ByVal levent As System.Windows.Forms.LayoutEventArgs)
         MyBase.OnLayout(levent)
         ' Reapplied on every layout so the button keeps its size, bold font and left dock.
         RENVEVIACollapseButton.Width = 16
         RENVEVIACollapseButton.Padding = New Padding(0, 4, 0, 0)
-        RENVEVIACollapseButton.Font = New Font(Font, FontStyle.Bold)
+        ' An equal font is not taken by the button, so it is dropped and the one in use is kept.
+        Dim newFont As New Font(Font, FontStyle.Bold)
+        If newFont.Equals(mButtonFont) Then
+            newFont.Dispose()
+        Else
+            Dim oldFont As Font = mButtonFont
+            mButtonFont = newFont
+            RENVEVIACollapseButton.Font = mButtonFont
+            If oldFont IsNot Nothing Then oldFont.Dispose()
+        End If
         RENVEVIACollapseButton.Dock = DockStyle.Left
     End Sub
 
