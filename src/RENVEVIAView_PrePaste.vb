@@ -66,7 +66,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
 
         Else
             DeltaX = fullbounds.Left Mod Selection.View.GridCellSize.Width + Selection.View.GridCellSize.Width
-            DeltaY = fullbounds.Top Mod Selection.View.GridCellSize.Height + Selection.View.GridCellSize.Width
+            DeltaY = fullbounds.Top Mod Selection.View.GridCellSize.Height + Selection.View.GridCellSize.Height
         End If
 
         Me.OriginalLocation = New PointF(fullbounds.Left, fullbounds.Top)
@@ -152,6 +152,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
             Return True
         Else
             Visible = True
+            timer.Start()
             Return False
         End If
     End Function
@@ -195,6 +196,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
         Workspace_Layers_Module.PreventJctLabelAlignWorkspaceRefresh = False
 
         Visible = False
+        timer.Stop()
     End Sub
     Public Sub btnCancelAction(o As Object, e As GoInputEventArgs)
         GlobalDeclarations.FORMMDI.SetForPrePaste(False)
@@ -204,6 +206,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
         DuplicateSpecialPipes_SourceTagsByNewTags.Clear()
         DuplicateSpecialJcts_SourceTagsByNewTags.Clear()
         Visible = False
+        timer.Stop()
     End Sub
 
     ''' <summary>
@@ -279,6 +282,7 @@ Friend Class RENVEVIAView_PrePaste : Inherits GoNode
         Else
             g.FillRectangle(brush2, Bounds.X, Bounds.Y, Bounds.Width, Bounds.Height)
         End If
+        pen.Dispose() : brush.Dispose() : brush2.Dispose()
         MyBase.Paint(g, view)
     End Sub
     Dim switch As Boolean
