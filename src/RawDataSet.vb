@@ -101,6 +101,7 @@ Friend Class RawDataSet
         ' Example: with 3 columns, removing column 1 moves column 2 to 1 and column 3 to 2,
         ' and the count becomes 2.
         For j = Column + 1 To mvarNumYGroups
+            mvarYUnits(j - 1) = mvarYUnits(j)
             For i = 1 To mvarNumDataPoints
                 mvarYValue(j - 1, i) = mvarYValue(j, i)
             Next i
@@ -913,7 +914,7 @@ Friend Class RawDataSet
             Next ISolverIndex
 
             'Now import all data from input list
-            For NormalDataIndex = 1 To (NewColumnData.Count - 1)
+            For NormalDataIndex = 1 To Math.Min(NewColumnData.Count, Me.NumDataPoints)
                 ' The list is 0-based: item k-1 goes to point k.
                 mvarYSolver(YColNum, NormalDataIndex) = NewColumnData(NormalDataIndex - 1)
             Next NormalDataIndex
@@ -2228,7 +2229,7 @@ Friend Class RawDataSet
                             If DummyInteger = 0 Then
                                 ' SortDirection 1 inserts in ascending x order (mode -2), -1
                                 ' in descending order (mode -4), and any other value
-                                ' overwrites the last row (mode -1).
+                                ' appends in grid order (mode 0).
                                 If SortDirection = 1 Then
                                     TempIVar = CSingle(.TextMatrix(RowIndex, XCol), False, False)
                                     TempDVar = CSingle(.TextMatrix(RowIndex, YColIndex), False, False)
@@ -2240,7 +2241,7 @@ Friend Class RawDataSet
                                 Else
                                     TempIVar = CSingle(.TextMatrix(RowIndex, XCol), False, False)
                                     TempDVar = CSingle(.TextMatrix(RowIndex, YColIndex), False, False)
-                                    DummyInteger = AddXYData(TempIVar, TempDVar, YColIndex - XCol, -1)
+                                    DummyInteger = AddXYData(TempIVar, TempDVar, YColIndex - XCol, 0, True)
                                 End If
                             Else
                                 ' Later numeric columns on the same row overwrite at the row
@@ -2725,7 +2726,7 @@ Friend Class RawDataSet
                 ReturnVal = Interpolate_Y(A(LeftPoint) + B(LeftPoint) * (IndependentValue - (mvarXSolver(LeftPoint))) + VolumeChange, mvarYSolver(YDataColumn, LeftPoint), mvarYSolver(YDataColumn, RightPoint), mvarXSolver(LeftPoint), mvarXSolver(RightPoint)) 'convert volume to xvalue of independent variable
             Else
                 Do
-                    If Math.Abs(VolumeChange) <= VolDifference + XSegmentVol Then
+                    If Math.Abs(VolumeChange) <= VolDifference + XSegmentVol AndAlso Not Flag1 Then
                         ReturnVal = Interpolate_Y(mvarYSolver(YDataColumn, RightPoint) + VolDifference - Math.Abs(VolumeChange), mvarYSolver(YDataColumn, LeftPoint), mvarYSolver(YDataColumn, RightPoint), mvarXSolver(LeftPoint), mvarXSolver(RightPoint)) 'convert volume to xvalue of independent variable
                         Exit Do
                     Else
@@ -2955,6 +2956,11 @@ Friend Class RawDataSet
                 DiscardPoint = True
             End If
         Next PointIndex
+        If DiscardPoint AndAlso mvarYValue(1, mvarNumDataPoints) <> FirstY Then
+            NewSingleLoopIndex = NewSingleLoopIndex + 1
+            NewX(NewSingleLoopIndex) = FirstX
+            NewY(NewSingleLoopIndex) = FirstY
+        End If
         NewSingleLoopIndex = NewSingleLoopIndex + 1
         FirstX = mvarXValue(mvarNumDataPoints)
         FirstY = mvarYValue(1, mvarNumDataPoints)
