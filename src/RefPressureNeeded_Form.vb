@@ -61,6 +61,8 @@ Friend Class RefPressureNeeded_Form
 
         Call CommonControls.SetFonts(Me)
 
+        Me.KeyPreview = True
+
         ' Load clears the flag and then writes the default wording. IsSystemCurve or
         ' IsAfterSpecialJctChange must therefore be set after the form has loaded, or their text
         ' is replaced.
@@ -131,13 +133,16 @@ Friend Class RefPressureNeeded_Form
         End Set
     End Property
 
+    Private mvarIsAfterSpecialJctChange As Boolean
     Friend Property IsAfterSpecialJctChange() As Boolean
         Get
+
+            IsAfterSpecialJctChange = mvarIsAfterSpecialJctChange
 
         End Get
         Set(ByVal Value As Boolean)
 
-            mvarIsSystemCurve = Value
+            mvarIsAfterSpecialJctChange = Value
 
             ' Setting False leaves the label text as it is.
             If Value Then
