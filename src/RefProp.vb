@@ -1811,6 +1811,12 @@ Module RefProp
                 FldFiles = IO.File.ReadAllLines(FldFileName)
                 Dim A2FlagPresent As Boolean = False
                 Dim HashValPresent As Boolean = False
+                ShortName = ""
+                FluidName = ""
+                [Structure] = ""
+                ChemFormula = ""
+                SynonymName = ""
+                HashVal = ""
                 For Each strFile As String In FldFiles
                     '   Process header information from files
                     If strFile.IndexOf("!short name", 0, StringComparison.CurrentCultureIgnoreCase) > -1 Then
@@ -1865,9 +1871,8 @@ Module RefProp
                     End If
 
                 Next
-                ' The header variables are declared outside the file loop and are not cleared
-                ' between files. A file lacking a line keeps the previous file's value, and only a
-                ' value never set becomes "-".
+                ' The header variables are declared outside the file loop and are cleared at the
+                ' start of each file, so a value the file does not set becomes "-".
                 If ShortName = "" Then ShortName = "-"
                 If FluidName = "" Then FluidName = "-"
                 If [Structure] = "" Then [Structure] = "-"
@@ -1932,7 +1937,7 @@ Module RefProp
                         ItemToAdd.RefPropFluidIR = 1
                         Dim TempString As String = FldFileName.Substring(FldFileName.LastIndexOf("\") + 1)
                         ItemToAdd.FluidFileName = TempString
-                        RefPropFluidDataList.Add(ItemToAdd.RefPropFluidIR, ItemToAdd)
+                        If Not RefPropFluidDataList.ContainsKey(ItemToAdd.RefPropFluidIR) Then RefPropFluidDataList.Add(ItemToAdd.RefPropFluidIR, ItemToAdd)
                     Else
                         Continue For
                     End If
@@ -1950,8 +1955,8 @@ Module RefProp
 
     ''' <summary>
     ''' CurrentFluid short-circuits repeat setups, because SETUPdll reloads the fluid files and is
-    ''' costly. CurrentFluid is only written here, so it records the last pure fluid loaded, not
-    ''' mixtures.
+    ''' costly. Mixture setups reset CurrentFluid, so it records the pure fluid currently loaded,
+    ''' if any.
     ''' </summary>
     Private Sub SetupPureFluid(ByRef FluidIn As String)
         If CurrentFluid = FluidIn Then Exit Sub
@@ -1978,7 +1983,7 @@ Module RefProp
     ''' Builds a pipe-separated file list for SETUPdll. For example, {"METHANE.FLD","ETHANE.FLD"}
     ''' becomes "METHANE.FLD|ETHANE.FLD" padded to 10000 characters. The array order becomes the
     ''' component order for every composition array. ErrorNumber is not checked here, and
-    ''' CurrentFluid is not changed.
+    ''' CurrentFluid is reset to "None".
     ''' </summary>
     Private Sub SetupMixture(ByVal FluidsIn() As String)
         ' Set up the REFPROP dll to handle a mixture
@@ -1994,6 +1999,7 @@ Module RefProp
         RefPropFluid &= "".PadLeft(10000 - RefPropFluid.Length)
         SETPATHdll(RefpropFluidsPathFortran, 255)
         SETUPdll(NumberOfComponents, RefPropFluid, MixFile, FluidReference, ErrorNumber, ErrorString, 10000, 255, 3, 255)
+        CurrentFluid = "None"
 
     End Sub
 
@@ -2015,6 +2021,7 @@ Module RefProp
         RefPropFluid &= "".PadLeft(10000 - RefPropFluid.Length)
         SETPATHdll(RefpropFluidsPathFortran, 255)
         SETUPdll(NumberOfComponents, RefPropFluid, MixFile, FluidReference, ErrorNumber, ErrorString, 10000, 255, 3, 255)
+        CurrentFluid = "None"
         If ErrorNumber = 0 Then
             Return True
         Else
@@ -2641,6 +2648,7 @@ Module RefProp
         Dim Input_value As Double
         Dim QualityValue As Double = 0
         Dim Derivs(200) As Double
+        Dim CritDerivs(200) As Double
         Dim Units_string As String = "".PadLeft(255)
         Dim UnitCode As Integer = 0
         Dim LiquidComp(20) As Double
@@ -2661,9 +2669,9 @@ Module RefProp
             Output_string &= "".PadLeft(255 - Output_string.Length)
             Input_string = "PCRIT"
             Input_string &= "".PadLeft(255 - Input_string.Length)
-            REFPROPdll(Fluid_string, Input_string, Output_string, Iunit, Imass, Iflag, 0, QualityValue, zm(0), Derivs(1), Units_string, UnitCode, _
+            REFPROPdll(Fluid_string, Input_string, Output_string, Iunit, Imass, Iflag, 0, QualityValue, zm(0), CritDerivs(1), Units_string, UnitCode, _
                        LiquidComp(1), VaporComp(1), ThirdComp(1), Quality_out, Ierror, SError, 10000, 255, 255, 255, 255)
-            If Input_value > Derivs(1) Then '(MPa)
+            If Input_value > CritDerivs(1) Then '(MPa)
                 Output_string = "TC"
                 Output_string &= "".PadLeft(255 - Output_string.Length)
                 Input_string = "TCRIT"
@@ -2935,7 +2943,7 @@ Module RefProp
         Dim VaporDensity As Double
         Dim LiquidDensity As Double
 
-        DPTSATKdll(CLng(CompositionArray(CLng(FluidIndex))), TempInK, kph, SatVaporPressInMPa, VaporDensity, LiquidDensity, 0, _
+        DPTSATKdll(CLng(FluidIndex) + 1, TempInK, kph, SatVaporPressInMPa, VaporDensity, LiquidDensity, 0, _
                    ErrorNumber, ErrorString, 255)
 
         SatVaporPressInPsia = SatVaporPressInMPa / 1000 * BarPerMpa * PsiaPerBar
