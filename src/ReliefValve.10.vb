@@ -62,6 +62,10 @@ Partial Friend Class ReliefValve
         RefDensityType = X.RefDensityType
         RefDensityUserValue = X.RefDensityUserValue
         RefDensityUserUnits = X.RefDensityUserUnits
+        X = Nothing
+        LoadFlag = False
+        CalcBaseArea()
+        LoadFlag = OldLoad
         Exit Sub
       End If
       '* not a data file update but has similar option levels when copying components
