@@ -422,6 +422,7 @@ Partial Friend Class ReliefValve
         'Following get the Pipe Class data
         'PIPESTRUCSCHEDULE
         'PIPESTRUCROUGHNESS
+        CtrVal = 2154
         Call CompareVariableDataString(ActionType, 1, CtrVal, 4, TempString, _
                 ScStrCountVal, IPos, ScenarioString, PaStrCountVal, _
                 ParentPos, ParentString, SepType, JctTypeDataSource, _
