@@ -181,8 +181,7 @@ Partial Friend Class ReliefValve
 
         Dim TransientErrors As String
         Dim bOK As Boolean = True
-        ' Any exception is swallowed, and the function then returns False, the Boolean default,
-        ' with no message added for it.
+        ' Any exception makes the function return False, and its message is added to ErrorList.
         Try
 
             ' Each value stays 0 when its units are missing, and the checks below test for <> 0 so
@@ -378,7 +377,8 @@ Partial Friend Class ReliefValve
 
             Return bOK
         Catch ex As Exception
-
+            ErrorList &= Chr(149) & " Data check could not be completed: " & ex.Message & vbCrLf
+            Return False
         End Try
     End Function
 
