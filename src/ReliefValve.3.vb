@@ -70,12 +70,9 @@ Partial Class ReliefValve
                             RemotePipeNumber = 0
                         End If
                     Case Is = jctreliefvalvelistItems.jctreliefvalvelistApplyRateLimits
-                        ' This clears the rate flags on the source valve, not on this one, when
-                        ' this valve's opening or closing type is not 2. The flags copied at the
-                        ' end of this case then arrive False, so rate limits are only carried over
-                        ' for a type 2 profile.
-                        If OpeningType <> 2 Then MyRValve.ApplyOpeningRate = False
-                        If ClosingType <> 2 Then MyRValve.ApplyClosingRate = False
+                        ' The rate flags copied at the end of this case are cleared on this valve
+                        ' when its opening or closing type is not 2, so rate limits are only
+                        ' carried over for a type 2 profile.
                         NumberofRateDataPoints = MyRValve.NumberofRateDataPoints
                         ' ReDim discards the old rate tables and sizes them 0..N. Entries 1..N are
                         ' filled from the source, and entry 0 is left at its default.
@@ -91,6 +88,8 @@ Partial Class ReliefValve
                         Next j
                         ApplyClosingRate = MyRValve.ApplyClosingRate
                         ApplyOpeningRate = MyRValve.ApplyOpeningRate
+                        If OpeningType <> 2 Then ApplyOpeningRate = False
+                        If ClosingType <> 2 Then ApplyClosingRate = False
                     ' Checking any one of these six items copies the whole loss-model group, not
                     ' just the item that was checked.
                     Case Is = jctreliefvalvelistItems.jctreliefvalvelistClosingType, _
