@@ -438,7 +438,7 @@ Partial Friend Class ReliefValve_Form
                 SpecWindowPasteMultipliers(GridObj)
             Case mClear.Name
                 GridObj.Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
-                If TAB_Specs.SelectedTab Is TAB_ValveModel Then
+                If TAB_Specs.SelectedTab Is TAB_LossModel Then
                     If OPT_Loss_CvConstant.Checked = True Then
                         SpecWindowLoadMultiplierHeaders(Me, True, "Cv", True, True, True, 21)
                     ElseIf OPT_Loss_KvConstant.Checked = True Then
