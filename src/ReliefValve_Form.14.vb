@@ -304,6 +304,8 @@ Partial Friend Class ReliefValve_Form
 		
 		If TXT_Loss.Text = "0" Then TXT_Loss.Text = ""
 		If IsAutomatedSizingUsedAny() Then
+			TAB_Curve.Enabled = True
+			TAB_Curve.Visible = True
 			ResizeLossMultipliersControlsForArrowANS(True)
 			
 			TAB_Curve_Graph.TabVisible = False
