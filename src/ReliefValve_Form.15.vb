@@ -117,7 +117,9 @@ AfterConstantsButtonFlash:
            SizeGridGeneric(GRD_Constants, 10, 0, False, False)
 
            'Need to decide which tab should be active, based on if the user is using Optimization or not.
-           TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
+           If Not IsAutomatedSizingUsedAny() Then
+               TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
+           End If
 
            If HighlightOn Then
                ToggleHighlightTwice()
