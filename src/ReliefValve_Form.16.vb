@@ -315,6 +315,7 @@ Partial Friend Class ReliefValve_Form
             .HideObjectList = True
             .ShowDialog(Me)
         End With
+        DA_Form.Dispose()
 
         'Refill list box
         DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, enumDesignAlertCategories.JunctionData, True)
