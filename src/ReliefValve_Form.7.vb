@@ -68,7 +68,7 @@ Partial Class ReliefValve_Form
 				End If
 
 				If OPT_CloseType_Pressure.Checked Then
-					TXT_Overpressure.BackColor = EditColor
+					TXT_BlowdownPressure.BackColor = EditColor
 				End If
 
 				' This must follow the valve-type block: a disabled pressure box ends up gray
