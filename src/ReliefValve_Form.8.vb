@@ -100,9 +100,9 @@ Partial Friend Class ReliefValve_Form
 			ElseIf .CrackPressureType = JReliefValvePressureTypeEnum.Pressure Then
 				OPT_PressureControlType_Pressure.Checked = True
 
-				' This reads the checkbox as it stands on entry. Balanced is copied into it only
-				' further down, so the unit list here follows the earlier checkbox state.
-				If CHK_ConstantBackpressure.Checked Then
+				' The unit list follows the stored Balanced flag, which is copied into the checkbox
+				' further down.
+				If .Balanced Then
 					Load_Pressure_Units(CMB_PressureUnits)
 					Load_Pressure_Units(CMB_OverpressureUnits)
 					Load_Pressure_Units(CMB_BlowdownPressureUnits)
@@ -292,8 +292,7 @@ Partial Friend Class ReliefValve_Form
 			End If
 
 			' Y index n goes to grid column n + 1. Even Y indices are written only when there are
-			' two Y groups and the grid has that column. Columns 4, 6 and 8 are blanked whenever Y
-			' index 1 is unset, whatever their own values.
+			' two Y groups and the grid has that column.
 			With .LossMultipliers
 				For i = 1 To .NumDataPoints
 					GRD_LossMultiplier.set_TextMatrix(i, 1, ToSTR(.XValue(i)))
@@ -313,7 +312,7 @@ Partial Friend Class ReliefValve_Form
 						End If
 					End If
 
-					If .YValue(i, 1) > GetSpecialOutputFlags(0, True) Then
+					If .YValue(i, 3) > GetSpecialOutputFlags(0, True) Then
 						GRD_LossMultiplier.set_TextMatrix(i, 4, ToSTR(.YValue(i, 3)))
 					Else
 						GRD_LossMultiplier.set_TextMatrix(i, 4, "")
@@ -327,7 +326,7 @@ Partial Friend Class ReliefValve_Form
 						End If
 					End If
 
-					If .YValue(i, 1) > GetSpecialOutputFlags(0, True) Then
+					If .YValue(i, 5) > GetSpecialOutputFlags(0, True) Then
 						GRD_LossMultiplier.set_TextMatrix(i, 6, ToSTR(.YValue(i, 5)))
 					Else
 						GRD_LossMultiplier.set_TextMatrix(i, 6, "")
@@ -341,7 +340,7 @@ Partial Friend Class ReliefValve_Form
 						End If
 					End If
 
-					If .YValue(i, 1) > GetSpecialOutputFlags(0, True) Then
+					If .YValue(i, 7) > GetSpecialOutputFlags(0, True) Then
 						GRD_LossMultiplier.set_TextMatrix(i, 8, ToSTR(.YValue(i, 7)))
 					Else
 						GRD_LossMultiplier.set_TextMatrix(i, 8, "")
