@@ -23,9 +23,9 @@ Friend Class Renumber_Form
                 Exit Sub
             ElseIf Not IsNumeric(.Text) Then
                 Exit Sub
-            ElseIf CShort(.Text) < 0 Then
-                .Text = ToSTR(Math.Abs(CShort(.Text)))
-            ElseIf CShort(.Text) > 1000 Then
+            ElseIf CDbl(.Text) < 0 Then
+                .Text = ToSTR(Math.Abs(CDbl(.Text)))
+            ElseIf CDbl(.Text) > 1000 Then
                 .Text = "1000"
             End If
         End With
@@ -103,6 +103,11 @@ Friend Class Renumber_Form
         Dim strEntry As String = CMB_Increment.Text
 
         TagIncrement = CInteger(strEntry, Cancelled)
+        If TagIncrement = 0 Then
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            ShowMessage("Invalid increment. Please enter a number greater than 0.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            Exit Sub
+        End If
         NumObjNumbered = GetNumberSelected()
 
         LowTagPipeIndex = Workspace_Mod.LowTagPipeIndex()
@@ -439,7 +444,7 @@ Friend Class Renumber_Form
                             ' TempJctIndex holds a signed pipe tag here, not a junction index.
                             TempJctIndex = JctObj(JctIndex).PipeNumber(i)
                             If TempJctIndex <> 0 Then
-                                TempPipeIndex = PipeIndexFromTag(TempJctIndex)
+                                TempPipeIndex = PipeIndexFromTag(Math.Abs(TempJctIndex))
                                 If TempJctIndex > 0 Then
                                     PipeObj(TempPipeIndex).DownstreamJctLabel = CurrentTag
                                 Else
