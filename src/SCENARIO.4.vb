@@ -311,7 +311,7 @@ Partial Friend Class Scenario
         ' Size matches 0.01. For example, method 4 clears it, and method 5 with 2 segments keeps
         ' it whatever the Mach size. This must follow the Method, Segments and Mach Size reads. A
         ' key missing from the file leaves the previous value in place for this test.
-        If LocalSettingsUDT.SolutionMethod <> 5 Or (LocalSettingsUDT.SolutionMethod = 5 And (LocalSettingsUDT.LengthSegments <> 2 And LocalSettingsUDT.MachSize <> 0.01)) Then LocalSettingsUDT.UseRecommendedMethod = False
+        If LocalSettingsUDT.SolutionMethod <> 5 Or (LocalSettingsUDT.SolutionMethod = 5 And (LocalSettingsUDT.LengthSegments <> 2 And LocalSettingsUDT.MachSize <> 0.01F)) Then LocalSettingsUDT.UseRecommendedMethod = False
 
         Call GetInputLine("IsothermalTemp", RetVal, ReadString, ErrLocation)
         If RetVal = 0 And DontClean Then Exit Sub
