@@ -289,7 +289,7 @@ Partial Module SOLVMOD2
             ' results.
             CompressorHead_From_ReferenceStagPressureRatio = CompPumpThermalEff * InputGammaRatio * InputRg *
                                                              InletStagTemperature_Ref *
-                                                             ((StagnationPressureRatio_Ref) ^ CompPumpThermalEff - 1)
+                                                             ((StagnationPressureRatio_Ref) ^ (1 / CompPumpThermalEff) - 1)
 
         End With
 
