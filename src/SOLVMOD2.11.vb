@@ -313,7 +313,7 @@ NextLeg6:
             ' Near zero a relative change would blow up, so an absolute tolerance of 1e-5 is used.
             ' Otherwise the test is relative: at T1 = 500 a change of 0.0004 gives 8e-7, which
             ' passes 1e-6.
-            If T1 < 1.0 Then
+            If Math.Abs(T1) < 1.0 Then
                 Diff = Math.Abs(T1 - T0)
                 TDEC = 0.00001
             Else
@@ -419,6 +419,7 @@ NextLeg6:
                         ' Choked flow depends only on upstream stagnation pressure, in a linear
                         ' relation with RLegChoke.
                         NewFlow = JctObj(JctIndexUp).OutputPressureStag / .RLegChoke
+                        If .FlowLeg < 0.0 Then NewFlow = -NewFlow
 
                     Case ChokeParams.BOUNDED_REGULAR, ChokeParams.BOUNDED_FACTORED
                         NewFlow = .FlowLeg  ' do not change flow
