@@ -328,7 +328,7 @@ Partial Module SOLVMOD2
                                     End If
                                 Next
                                 'If we have all dependent switching CV legs, check the upper bound on pressure flow relationship
-                                If (flagCHOKE > 0) And (.ChokeStatus < GlobalDeclarations.ChokeParams.CHOKE_DEPENDENT) Then
+                                If (flagCHOKE > 0) And (.ChokeStatus <= GlobalDeclarations.ChokeParams.CHOKE_DEPENDENT) Then
                                     If (.ChokeStatus = GlobalDeclarations.ChokeParams.UNCHOKED) Then
                                         .ChokeStatus = GlobalDeclarations.ChokeParams.CHOKE_DEPENDENT
                                         flagChanged = -1 'Force the loops to be redone since there is a change in valve choke status
