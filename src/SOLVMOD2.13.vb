@@ -878,10 +878,10 @@ Partial Module SOLVMOD2
                                 Case 7
                                     Mach = MachIsothermalFromfL_D(Mach_old, 2, Gamma, fki, MachFlag, -1, 1)
                                     T = T_old
-                                    To_ = TStag(J, T, P, Mach, Gamma, PipeObj(J).OutputRg(1), -1)
                                     ' At constant temperature P*M is constant. Doubling Mach from
                                     ' 0.3 to 0.6 halves the static pressure.
                                     P = P_old * Mach_old / Mach
+                                    To_ = TStag(J, T, P, Mach, Gamma, PipeObj(J).OutputRg(1), -1)
                                     Hs = H_From_T(T, P, J)
                                     Vsonic = a_sonic(J, T, P, Z, Gamma, PipeObj(J).OutputRg(1))
                                     ' A property error stops the routine, so later pipes keep
