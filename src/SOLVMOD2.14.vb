@@ -28,9 +28,9 @@ Partial Module SOLVMOD2
         Dim flow As Double
         Dim NumLegsAtJct As Integer
 
-        ' When DoConcentrations is True and Balance Concentrations is off, the Exit Sub below
-        ' leaves the whole routine, so the UpdateJunctionData phase is skipped too.
-        If DoConcentrations Then
+        ' When Balance Concentrations is off, the concentration phase is skipped, but the
+        ' UpdateJunctionData phase still runs.
+        If DoConcentrations AndAlso ComponentData.SolutionData.ConcentrationBalance Then
 
             'Don't do anything if Balance Concentrations is not checked
             If ComponentData.SolutionData.ConcentrationBalance = False Then Exit Sub
@@ -467,10 +467,10 @@ Partial Module SOLVMOD2
                         .OutputEnthalpyStag = H_out_Jct / sumtot
                         If .JctType <> JunctionTypeEnum.FLOWSECTION Then
 
-                            ' With exactly one inflow, the stored pipe temperature is used
+                            ' With exactly one inflow from a pipe, the stored pipe temperature is used
                             ' directly, avoiding an enthalpy-to-temperature inversion. Temperature
                             ' holds the last inflowing pipe's value.
-                            If numinto = 1 Then
+                            If numinto = 1 And Not (.JctType = GlobalDeclarations.JctTypeEnum.BRANCHJUNCTION And (.FlowJct > 0.0#)) Then
                                 .OutputTemperatureStag = Temperature
                             Else
                                 'for the pipes inside the junction: the calculation should solve for the pressure at the junction, and the temperature - it should be the pressure at this junction
