@@ -232,6 +232,8 @@ Partial Module SOLVMOD2
 
                                         If .JBranch.BoundaryTempEnthFlag = 1 Then
                                             EnthalpyFromTemperature = Temperature_InFlowPipe(jb)
+                                            SetPureJctConcentration(jb, pb)
+                                            Temperature_Jct = T_FROM_H_Arrow(EnthalpyFromTemperature, DeltaStaticPressure, -jb)
                                         Else
 
                                             SetPureJctConcentration(jb, pb)
@@ -454,12 +456,14 @@ Partial Module SOLVMOD2
                                                 ' converged.
                                                 If DeltaPressureDriving = DeltaBracket(2) Then
                                                     DeltaPressureDriving = 0.0
+                                                    Temperature_Interpolated = Temperature_Iterate
                                                 Else
                                                     Temperature_Interpolated = CommonNumbers.Interpolate_Y_Double(0.0, DeltaPressureDriving, DeltaBracket(2), Temperature_Iterate, TemperatureBracket(2))
                                                 End If
                                             Else
                                                 If DeltaPressureDriving = DeltaBracket(1) Then
                                                     DeltaPressureDriving = 0.0
+                                                    Temperature_Interpolated = Temperature_Iterate
                                                 Else
                                                     Temperature_Interpolated = CommonNumbers.Interpolate_Y_Double(0.0, DeltaPressureDriving, DeltaBracket(1), Temperature_Iterate, TemperatureBracket(1))
                                                 End If
@@ -522,6 +526,12 @@ Partial Module SOLVMOD2
                                 If Iteration > 1000 Then
                                     System.Diagnostics.Debug.Assert(False)
                                     SolverError = SolverErrorEnum.MIXTURE_ENTHALPY_CONVERGENCE_ERROR
+                                    For iPipe = 1 To MaxPipeIndex
+                                        PipeObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
+                                    Next
+                                    For iPipe = 1 To MaxJctIndex
+                                        JctObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
+                                    Next
                                     Exit Sub
                                 End If
 
@@ -668,13 +678,14 @@ Partial Module SOLVMOD2
 
                                     If .JctType = 1 And JctObj(jb).FlowJct < 0.0 Then
                                         .SaveRestoreConcentrations(saverestoreEnum.dataRestore)
+                                        Temperature_Jct = T_FROM_H_Arrow(Enthalpy_Jct, .OutputPressureStag, -jb)
                                         For pb = 1 To NumberOfPureFluids
                                             If .GetSavedConc(pb) > 0.0 Then
                                                 If .JBranch.BoundaryTempEnthFlag = 1 Then
                                                     EnthalpyFromTemperature = Temperature_InFlowPipe(jb)
                                                 Else
                                                     SetPureJctConcentration(jb, pb)
-                                                    EnthalpyFromTemperature = H_From_T(Temperature_Iterate, Enthalpy_Jct_Pipe(jb, pb), -jb)
+                                                    EnthalpyFromTemperature = H_From_T(Temperature_Jct, Enthalpy_Jct_Pipe(jb, pb), -jb)
                                                 End If
                                                 SIF += .GetSavedConc(pb) * Math.Abs(JctObj(jb).FlowJct) * EnthalpyFromTemperature
                                             End If
@@ -752,6 +763,12 @@ Partial Module SOLVMOD2
                                 If Iteration > 1000 Then
                                     System.Diagnostics.Debug.Assert(False)
                                     SolverError = SolverErrorEnum.MIXTURE_ENTHALPY_CONVERGENCE_ERROR
+                                    For iPipe = 1 To MaxPipeIndex
+                                        PipeObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
+                                    Next
+                                    For iPipe = 1 To MaxJctIndex
+                                        JctObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
+                                    Next
                                     Exit Sub
                                 End If
 
