@@ -482,7 +482,7 @@ Partial Module SOLVMOD2
             M1 = M1Prev
             If Not ChangedAlotDouble(To1, ToPrev, 0.000005) Then To1 = ToPrev
             If Not ChangedAlotDouble(T1, T1Prev, 0.000005) Then T1 = T1Prev
-            If Not ChangedAlotDouble(P1, PoPrev, 0.000005) Then Po1 = PoPrev
+            If Not ChangedAlotDouble(Po1, PoPrev, 0.000005) Then Po1 = PoPrev
             If Not ChangedAlotDouble(Z1, Z1Prev, 0.000005) Then Z1 = Z1Prev
             If Not ChangedAlotDouble(GAMMA, GAMMAPrev, 0.000005) Then GAMMA = GAMMAPrev
 
