@@ -104,9 +104,9 @@ Partial Module SOLVMOD2
                         End If
                     Case CodeBase.JunctionType.Valve
                         ValueCheck = .JControlValve.ControlUnits
-                        ' Only pressure-type valves whose control units are a standard flow unit
+                        ' Only non-pressure valves whose control units are a standard flow unit
                         ' are checked here.
-                        If .JControlValve.ValveType = ValveType.Pressure And
+                        If .JControlValve.ValveType <> ValveType.Pressure And
                               Units_Mod.IsStdNormFlow(ValueCheck) = True And
                               .SpecialCondition = 0 Then
                             PipeIndex = .PipeIndex(1)
