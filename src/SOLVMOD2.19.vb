@@ -465,7 +465,7 @@ L11:
             LM = 13.7
             Lmu = 1.7
             bmu = 890.0#
-            GasRho = CSng(1.9858532979618 / PipeObj(ValvePipeIndex).OutputRg(EndPoint))
+            GasRho = CSng(1.9858532979618 / PipeObj(ValvePipeIndex).OutputRg(FindPipeEndpoint(ValvePipeIndex, JctIndex)))
             ' The factor depends on Cv/d^2 against 0.016*645 = 10.32. For example, Cv = 20 with d
             ' = 1 inch gives 20 > 10.32, so localF = 890/400 = 2.225.
             If Cv / ValveIDInch ^ 2.0# > 0.016 * localL Then
@@ -517,7 +517,7 @@ L13:
                 LM = 13.7
                 Lmu = 1.7
                 bmu = 890.0#
-                GasRho = CSng(1.9858532979618 / PipeObj(ValvePipeIndex).OutputRg(EndPoint))
+                GasRho = CSng(1.9858532979618 / PipeObj(ValvePipeIndex).OutputRg(FindPipeEndpoint(ValvePipeIndex, JctIndex)))
                 Do Until lastpr < ConvTol Or CvIncrement < ConvTol * 0.01
                     If Cv / ValveIDInch ^ 2.0# > 0.016 * localL Then
                         localF = CSng(bmu / (Cv / ValveIDInch ^ 2.0#) ^ 2.0#)
@@ -554,10 +554,12 @@ L13:
                         lastCvDiff = lastpr
                     End If
                 Loop
+                Call Get_Xt_From_Cv(JctIndex, Cv, XTP, XtA, XtB)
                 ' A matched Cv above MaxCv cannot be reached. Cv is clamped to MaxCv and the
                 ' downstream pressure is recomputed once at L11.
                 If CvCalc > GlobalDeclarations.JctObj(JctIndex).JReliefValve.MaxCv Then
                     Cv = GlobalDeclarations.JctObj(JctIndex).JReliefValve.MaxCv
+                    Call Get_Xt_From_Cv(JctIndex, Cv, XTP, XtA, XtB)
                     GoTo L11
                 End If
                 If P_Down = 0.0# Then
