@@ -277,7 +277,7 @@ Partial Module SOLVMOD2
                 ' Keep the trial flow away from zero so the relative convergence test, which
                 ' divides by flo_, stays finite.
                 If (Abs(flo_) < FlowRateMinAllowed) Then
-                    flo_ = sdir * FlowRateMinAllowed
+                    flo_ = FlowRateMinAllowed
                 End If
             End If
 
@@ -293,9 +293,9 @@ Partial Module SOLVMOD2
         End If
 
         With SolverLegObj(Leg)
-            ' The sign follows the end pressures only. The pump clause used for the integration
-            ' direction is not applied here.
-            If JctObj(.FirstJctIndex).OutputPressureStag + .dPAddLeg >= JctObj(.LastJctIndex).OutputPressureStag Then
+            ' The sign follows the integration direction, including the pump clause used to
+            ' choose it.
+            If sdir = FORWARD Then
                 LegCalcKnownDP = flo_
             Else
                 LegCalcKnownDP = -flo_
