@@ -256,7 +256,7 @@ BeginIteration:
                             LastPo_2 = deltaPo
 
                             PerformLengthMarchFlowCalc(Pipe, Mdot_pipe, M2, GAMMA2, CP1, Z2, Po_2, To_1, To_2, T1, T2, Ho_1, Ho_2, P1, P2, SectionLength, FL_D_factor, TWall, VelocityFPS, AvgGravityHead, gravity_acceleration, Density)
-                            If SolveMod.SolverError < 0 Then Exit Sub
+                            If SolveMod.SolverError <= -5 Then Exit Sub
 
                             If AsinPipeOK Then
                                 GravityTerm = gravity_acceleration * AvgGravityHead / (CommonNumbers.Avg_D(T1 * Z1, T2 * Z2) * staticRG) * 0.00128506746
@@ -475,7 +475,7 @@ PerformSingleSectionCalculation:
                         CalcMethod = ComponentData.SolutionData.SolutionMethod
                         With PipeObj(Pipe)
                             If CalcMethod = 4 Then
-                                SectionLength_Cmd = ActualSectionLength / .NumCompSections
+                                SectionLength_Cmd = ActualSectionLength / .NumCompSectionsMin
                             End If
                             M2 = M1 + Machsize_Value
                             Rarefraction_Func_Factor = F_f(M1, M2, gamma1)
@@ -716,8 +716,8 @@ PerformSingleSectionCalculation:
                     End If
                     If MocGridMarch Then
                         ' On the MOC grid, results are saved only when X_Length equals the grid
-                        ' point exactly.
-                        If X_Length = ActualSectionLength * fmIteration Then Call SaveInternalPipeResults(fmIteration, ActualSectionLength * fmIteration, Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, NewValue, FL_D_factor, TWall, VelocityFPS, Density)
+                        ' point at Single precision.
+                        If CSng(X_Length) = CSng(ActualSectionLength * fmIteration) Then Call SaveInternalPipeResults(fmIteration, ActualSectionLength * fmIteration, Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, NewValue, FL_D_factor, TWall, VelocityFPS, Density)
                     Else
                         Call SaveInternalPipeResults(numberz, X_Length, Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, NewValue, FL_D_factor, TWall, VelocityFPS, Density)
                     End If
