@@ -268,7 +268,7 @@ Partial Module SOLVMOD2
                 u = M2 * a_sonic(Pipe1, Ho2, .OutputPressureStatic, Z2, gamma2, Rg)
                 .OutputEnthalpyStag = H_From_T(.OutputTemperatureStatic, .OutputPressureStatic, Pipe1) + 0.5 * u ^ 2 / 25036.849038259825# 'BTU/lbm
                 .OutputTemperatureStag = TStag(Pipe1, .OutputTemperatureStatic, .OutputPressureStatic, M2, gamma2, Rg, -1)
-                If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Function
+                If SolverError = SolverErrorEnum.STMCALC_ERROR Then Return SolverError
             End With
         End If
 
