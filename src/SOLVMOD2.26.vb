@@ -158,7 +158,7 @@ Partial Module SOLVMOD2
                     If .NumberOfPipes = 1 Then
                         GetChokedJctStagPressureDrop = PipeObj(PipeIndex).OutputPressureStag(PipeEndJct) - P_Exit(jct)
                     Else
-                        GetChokedJctStagPressureDrop = .OutputPressureStag - P_Exit(pipe)
+                        GetChokedJctStagPressureDrop = .OutputPressureStag - P_Exit(jct)
                     End If
                 Case enumJunctionType.JctType_PressureSafetyValve
                     ' Relief types other than 1 to 3 return 0.
@@ -443,15 +443,15 @@ Partial Module SOLVMOD2
             ' Converts only when the curve's pressure basis differs from the basis the caller
             ' asked for. DynHead is the inlet pipe's dynamic pressure minus the discharge pipe's,
             ' both taken at the per-pump flow.
-            If (thePump.Stagnation = StagnationEnum.USE_STAGNATION And Not ReturnStaticDP) OrElse (thePump.Stagnation = StagnationEnum.USE_STATIC And ReturnStaticDP) Then
+            If (thePump.Stagnation = StagnationEnum.USE_STAGNATION And ReturnStaticDP) OrElse (thePump.Stagnation = StagnationEnum.USE_STATIC And Not ReturnStaticDP) Then
                 'Convert stagnation specified to static if necessary
                 pipe = JctObj(jct).PipeIndex(JctEnd.IEND)
                 PipeEnd = JctObj(jct).PipeIndex(JctEnd.JEND)
                 DynHead = DynPressureInPipe_Arrow(jct, pipe, Abs(mdotOnePump), False, False) - DynPressureInPipe_Arrow(jct, PipeEnd, Abs(mdotOnePump), False, False)
                 If thePump.Stagnation = StagnationEnum.USE_STAGNATION Then
-                    DP = DP - DynHead
-                ElseIf thePump.Stagnation = StagnationEnum.USE_STATIC Then
                     DP = DP + DynHead
+                ElseIf thePump.Stagnation = StagnationEnum.USE_STATIC Then
+                    DP = DP - DynHead
                 End If
             End If
 
