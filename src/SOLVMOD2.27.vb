@@ -240,13 +240,13 @@ Partial Module SOLVMOD2
                         If ((.JValve.SpecialLossType And (.JValve.LossType = vlvStandard)) <> 0) Then
                             If Is_Exit_Type(JctIdx) Then
                                 ' Exit-type valves compare the pipe outlet with the junction's
-                                ' stagnation pressure. Other valves compare pipe outlet with pipe
-                                ' inlet.
+                                ' stagnation pressure. Other valves compare pipe outlet with the
+                                ' downstream pipe inlet.
                                 PressureDropRatio = PipeObj(PipeIdx).OutputPressureStag(2) / .OutputPressureStag
                             Else
                                 'Both pipe flows (Pipe cannot have only one junction per pipe end)
                                 JctIdxAux = .PipeIndex(2)
-                                PressureDropRatio = PipeObj(PipeIdx).OutputPressureStag(2) / PipeObj(PipeIdx).OutputPressureStag(1)
+                                PressureDropRatio = PipeObj(PipeIdx).OutputPressureStag(2) / PipeObj(JctIdxAux).OutputPressureStag(1)
                             End If
                             GasConstant = PipeObj(PipeIdx).OutputRg(2)
                             ZGas = PipeObj(PipeIdx).OutputZ(2)
