@@ -226,7 +226,7 @@ Partial Module SOLVMOD2
 				Dim PipeEndPoint As Integer
 				' EndPoint 1 selects the first-end extreme. Any other value selects the outlet
 				' end.
-				If EndPoint = 1 Then PipeEndPoint = PipeEndEnum.pipeEndTmin Else PipeEndPoint = PipeEndEnum.pipeEndTout
+				If EndPoint = 1 Then PipeEndPoint = PipeEndEnum.pipeEndPmin Else PipeEndPoint = PipeEndEnum.pipeEndPout
 				GetPipeSolution = ConvertPressure(MaxMinPipePress(PipeIndex, PipeEndPoint, False, False, False), "", TargetUnits, -1)
 			Case SolverParameterEnum.SolverParameter_MassFlow
 				Dim PipeEndPoint As Integer
