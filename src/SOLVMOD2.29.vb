@@ -31,7 +31,7 @@ Partial Module SOLVMOD2
 				PipeIndexA = ValveJctID.PipeIndex(1)
 			ElseIf ValveJctID.PipeIndexSigned(2) > 0 Then
 				PipeEndpoint1 = 2
-				PipeIndexA = ValveJctID.PipeIndex(1)
+				PipeIndexA = ValveJctID.PipeIndex(2)
 			End If
 			' With no pipe found for a side, its pressure stays 0.
 			If PipeIndexA > 0 Then
@@ -42,7 +42,7 @@ Partial Module SOLVMOD2
 
 			If ValveJctID.PipeIndexSigned(1) < 0 Then
 				PipeEndpoint2 = 1
-				PipeIndexB = ValveJctID.PipeIndex(2)
+				PipeIndexB = ValveJctID.PipeIndex(1)
 			ElseIf ValveJctID.PipeIndexSigned(2) < 0 Then
 				PipeEndpoint2 = 1
 				PipeIndexB = ValveJctID.PipeIndex(2)
@@ -566,7 +566,7 @@ Partial Module SOLVMOD2
 
 		' The static pressure and temperature at Mach 1 give the compressibility used in the
 		' mass-flow function.
-		PresStat_sonic = PStatic(-1, Po_1, 1#, gamma1, Rg, TempStag_sonic, TempStag_sonic, -1)
+		PresStat_sonic = PStatic(-1, Po_1, 1#, gamma1, Rg, To_1, TempStag_sonic, -1)
 		TempStat_sonic = TStatic(PipeIndex, To_1, PresStat_sonic, 1, gamma1, Rg, -1)
 		Z_sonic = Z_Fluid(1, PresStat_sonic, TempStat_sonic, Z1, False)
 		SonicArea = mdot * Sqrt(To_1) / Po_1 / MachFunction(1, gamma1, Z_sonic, Rg)
