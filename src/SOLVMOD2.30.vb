@@ -423,6 +423,7 @@ ByVal GAMMA As Double, ByVal Z1 As Double, ByVal Rg As Double, ByVal M1 As Doubl
         If n1 > 0 Then
             ' r selects the pipe whose Rg gives ROV. n1 is the inlet pipe whenever it was found.
             r = n1
+            n2 = SolveMod.FindPipeEndpoint(n1, JctIndex)
         Else 'Input pipe to the junction
             r = i
         End If
