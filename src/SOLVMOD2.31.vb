@@ -271,6 +271,8 @@ Partial Module SOLVMOD2
                             Exit Function
                         Else
                             Cv_From_K_Arrow = Cv_or_Kv_From_ControlValveTable(JctIndex)
+                            CvIsEstimated = False
+                            Exit Function
                         End If
                     ElseIf .JControlValve.LossType = LossTypeEnum.losstypeCV_OR_KV Then
                         If (.JControlValve.CvKvFromTable = 0) Then
@@ -281,6 +283,8 @@ Partial Module SOLVMOD2
                         Else
                             Kv = Cv_or_Kv_From_ControlValveTable(JctIndex)
                             Cv_From_K_Arrow = Units_Mod.Kv_To_Cv(Kv)
+                            CvIsEstimated = False
+                            Exit Function
                         End If
                     End If
                 End If
@@ -311,7 +315,7 @@ Partial Module SOLVMOD2
                 EndJ2 = 0
             Else                                                        '2 is upsteam
                 Pipe2 = JctObj(JctIndex).PipeIndex(1)
-                EndJ1 = 2
+                EndJ2 = 2
                 Pipe1 = 0
                 EndJ1 = 0
             End If
