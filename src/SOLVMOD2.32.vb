@@ -243,9 +243,9 @@ Partial Module SOLVMOD2
 
             Call SetPipesChokeStatus(Leg, Limflag, 0)
             If (mdot1 > 0.0) Then      'Find FirstPipe
-                FirstPipe = SolverLegObj(Leg).LastPipeIndex(False)
-            Else
                 FirstPipe = SolverLegObj(Leg).PipeIndex(1)
+            Else
+                FirstPipe = SolverLegObj(Leg).LastPipeIndex(False)
             End If
             If Limflag <> FirstPipe Then
                 StartPipe = Limflag
@@ -351,7 +351,7 @@ Partial Module SOLVMOD2
         If SystemData.DatabaseSource <> 2 Then Exit Sub
         Dim FluidChar As String
         Dim Rg_str, Mw_str As String
-        Dim Unit_Str As String
+        Dim Unit_Str As String = ParameterData.PreferredUnits(16)
         Dim Value As Single
 
         Dim ListBox As System.Windows.Forms.ListBox = FORMOutput.LST_GeneralOutput
