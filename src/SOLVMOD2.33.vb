@@ -191,6 +191,7 @@ Partial Module SOLVMOD2
 	
 	Friend Sub FillPipeAxialPointGrid(Optional ByVal FirstCall As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByRef UseOutputFile As Boolean = False)
 
+    Dim GridWasVisible As Boolean = FORMOutput.GRD_PipeInternal.Visible
     Try
       Dim PipeNum As Integer
       Dim PipeIndex As Integer, TotalAxialPoints As Long
@@ -209,7 +210,6 @@ Partial Module SOLVMOD2
       Dim AxPointValues() As Single
       Dim NumberDecimals As Long, FormattedPressureVal As String
       Dim ColCount As Integer
-      Dim GridWasVisible As Boolean
       Dim ParamDataObj As OutputParameter
       Dim StdPressure() As Double, StdTemp() As Double
       Dim Height1, Height2 As Integer
@@ -376,7 +376,7 @@ Partial Module SOLVMOD2
             ' results, so they are shown as text instead of being formatted as numbers.
             If PipeAxPointData(PtInPipe) > GetSpecialOutputFlags(0, True) Then
               AxPointText(PointIndex + PtInPipe) = AxPointText(PointIndex + PtInPipe) & vbTab & FormattedNumber(PipeAxPointData(PtInPipe), ParamMaxVal, ParamMinVal, OutputData.Digits)
-            ElseIf PipeObj(PipeIndex).SolutionStatus Then
+            ElseIf PipeObj(PipeIndexList(PointIndex + PtInPipe)).SolutionStatus <> 0 Then
               AxPointText(PointIndex + PtInPipe) = AxPointText(PointIndex + PtInPipe) & vbTab & LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_STATUS, "No Solution", "", "", "", "", "", "")
             Else
               AxPointText(PointIndex + PtInPipe) = AxPointText(PointIndex + PtInPipe) & vbTab & GetSpecialOutputText(PipeAxPointData(PtInPipe))
@@ -480,7 +480,11 @@ Partial Module SOLVMOD2
       End With
 
     Catch Ex As Exception
-
+      With FORMOutput.GRD_PipeInternal
+        .SupressDrawing = False
+        .Visible = GridWasVisible
+      End With
+      ShowMessage(Ex)
     End Try
 
   End Sub
