@@ -458,7 +458,7 @@ Partial Module SOLVMOD2
                                         ' residuals; Gm_dP and Ge_dP are their temperature slopes.
                                         Fm = mB * Slope_NetMassInt_dP - Slope_Rho_dP
                                         Gm_dP = mB * Slope_NetMassInt_dT - Slope_Rho_dT
-                                        Fe = mB * Slope_NetEnergyInt_dP + dPress - Slope_EnergyDensInt_dP
+                                        Fe = mB * Slope_NetEnergyInt_dP + dPress / 0.0069444438888889 * 0.00128506746 - Slope_EnergyDensInt_dP
                                         Ge_dP = mB * Slope_NetEnergyInt_dT - Slope_EnergyDensInt_dT
 
                                         ' Determinant of the 2x2 Jacobian; the corrections below
