@@ -355,7 +355,7 @@ Partial Module SOLVMOD2
                     Next
 
                     'Add new indexes to the list if needed.
-                    If indices.Contains(solveIndex) = False Then
+                    If solveIndex > 0 And indices.Contains(solveIndex) = False Then
                         indices.Add(solveIndex)
                     End If
                 End If
