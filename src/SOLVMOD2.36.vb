@@ -151,9 +151,10 @@ Partial Module SOLVMOD2
             msg &= vbCrLf & "Please make the necessary corrections."
             ShowMessage(msg, MessageBoxButtons.OK, vbExclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             For Each jdx As Integer In valveJunctionsMissingDataList.Values
-                ' The input xT is overwritten even when it was numeric and only the point count
-                ' failed.
-                JctObj(jdx).JValve.XtSet(-9.0E+29, diaChangeEnum.diaInput)
+                ' The input xT is overwritten only when it was not numeric.
+                If Not IsNumeric(JctObj(jdx).JValve.XT(diaChangeEnum.diaInput)) Then
+                    JctObj(jdx).JValve.XtSet(-9.0E+29, diaChangeEnum.diaInput)
+                End If
                 JctObj(jdx).Defined = False
                 ' This is called once per offending junction, with the same arguments each time.
                 SetModelDefinedStatus(1, False)
