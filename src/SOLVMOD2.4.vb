@@ -525,18 +525,21 @@ L4:
         Else    'Do it the new way : We need to determine properties at Tstat = Tstag - Mach number.
             ' A non-positive CpAtAvgT triggers a property lookup. The value found is returned
             ' through the ByRef argument to the caller.
+            If TStag1 > 0 And TStatic1 > 0 Then
+                ' TAvg is the mean when both temperatures are positive; for example, 540 and
+                ' 520 give 530. Otherwise the one positive temperature is used. The case where
+                ' both are non-positive already took the usual path.
+                TAvg = (TStag1 + TStatic1) / 2
+            ElseIf TStag1 > 0 Then
+                TAvg = TStag1
+            ElseIf TStatic1 > 0 Then
+                TAvg = TStatic1
+            End If
             If CpAtAvgT <= 0 Then  'CpAtAvgT is generally less than one and only calculated at the first call of the solve cycle if pipe is not adiabatic. It is >0 during each iterate cycle.
-                If TStag1 > 0 And TStatic1 > 0 Then
-                    ' TAvg is the mean when both temperatures are positive; for example, 540 and
-                    ' 520 give 530. Otherwise the one positive temperature is used. The case where
-                    ' both are non-positive already took the usual path.
-                    TAvg = (TStag1 + TStatic1) / 2
-                ElseIf TStag1 > 0 Then
-                    TAvg = TStag1
-                ElseIf TStatic1 > 0 Then
-                    TAvg = TStatic1
-                End If
                 GetProps_Cp_Gamma_Z_ASonic(Pipe, TAvg, P_1, CpAtAvgT, CpZ, gRgOverCp, gammaZ, False, 0.0#, 0.0#, 0.0#, 0.0F, False, True)
+            Else
+                Dim CpAtAvgTCopy As Single = CpAtAvgT
+                GetProps_Cp_Gamma_Z_ASonic(Pipe, TAvg, P_1, CpAtAvgTCopy, CpZ, gRgOverCp, gammaZ, False, 0.0#, 0.0#, 0.0#, 0.0F, False, True)
             End If
             ' When CpZ equals gamma1, gamma1/2 * (1 - 1/CpZ) reduces to (gamma1 - 1)/2, which is
             ' the usual formula.
@@ -566,15 +569,18 @@ L4:
            ComponentData.SystemData.GammaAccuracy = GammaAccuracyEnum.Constant Then
             PStatic = Po_1 * (1.0 + (((gamma1 - 1.0) / 2) * M1 ^ 2)) ^ (-gamma1 / (gamma1 - 1.0))
         Else
+            If TStag1 > 0 And TStatic1 > 0 Then
+                TAvg = (TStag1 + TStatic1) / 2
+            ElseIf TStag1 > 0 Then
+                TAvg = TStag1
+            ElseIf TStatic1 > 0 Then
+                TAvg = TStatic1
+            End If
             If CpAtAvgT <= 0 Then  'CpAtAvgT is generally less than one and only calculated at the first call of the solve cycle if pipe is not adiabatic. It is >0 during each iterate cycle.
-                If TStag1 > 0 And TStatic1 > 0 Then
-                    TAvg = (TStag1 + TStatic1) / 2
-                ElseIf TStag1 > 0 Then
-                    TAvg = TStag1
-                ElseIf TStatic1 > 0 Then
-                    TAvg = TStatic1
-                End If
                 GetProps_Cp_Gamma_Z_ASonic(Pipe, TAvg, Po_1, CpAtAvgT, CpZ, gRgOverCp, gammaZ, False, 0.0#, 0.0#, 0.0#, 0.0F, False, True)
+            Else
+                Dim CpAtAvgTCopy As Single = CpAtAvgT
+                GetProps_Cp_Gamma_Z_ASonic(Pipe, TAvg, Po_1, CpAtAvgTCopy, CpZ, gRgOverCp, gammaZ, False, 0.0#, 0.0#, 0.0#, 0.0F, False, True)
             End If
             PStatic = Po_1 * ((1.0 + (gamma1 / 2 * (1 - 1 / CpZ) * M1 ^ 2)) ^ (-gamma1 / (gamma1 - 1.0)))
         End If
