@@ -440,9 +440,9 @@ Partial Module SOLVMOD2
                         'change in enthalpy with KE - should reduce enthalpy to make pressure more
                         With PipeObj(pipeindex1)
                             InEnthalpy = .OutputEnthalpyStag(pipe_endpoint1)
+                            RG = .OutputRg(pipe_endpoint1)
                             GetPandTStatic(pipeindex1, .OutputPressureStag(pipe_endpoint1), .OutputTemperatureStag(pipe_endpoint1), .OutputMachNumber(pipe_endpoint1), .OutputGamma(pipe_endpoint1), RG, PStaticTemp, TstaticTemp, -1)
                             zDum = .OutputZ(pipe_endpoint1)
-                            RG = .OutputRg(pipe_endpoint1)
                             Gamma_Dum = .OutputGamma(pipe_endpoint1)
                             Mach_dum = .OutputMachNumber(pipe_endpoint1)
                             adum = a_sonic(pipeindex1, TstaticTemp, PStaticTemp, zDum, Gamma_Dum, RG)
@@ -456,12 +456,12 @@ Partial Module SOLVMOD2
 
                         With PipeObj(pipeindex2)
                             OutEnthalpy = .OutputEnthalpyStag(pipe_endpoint2)
+                            RG = .OutputRg(pipe_endpoint2)
                             GetPandTStatic(pipeindex2, .OutputPressureStag(pipe_endpoint2), .OutputTemperatureStag(pipe_endpoint2), .OutputMachNumber(pipe_endpoint2), .OutputGamma(pipe_endpoint2), RG, PStaticTemp, TstaticTemp, -1)
                             zDum = .OutputZ(pipe_endpoint2)
-                            RG = .OutputRg(pipe_endpoint2)
                             Gamma_Dum = .OutputGamma(pipe_endpoint2)
                             Mach_dum = .OutputMachNumber(pipe_endpoint2)
-                            adum = a_sonic(pipeindex1, TstaticTemp, PStaticTemp, zDum, Gamma_Dum, RG)
+                            adum = a_sonic(pipeindex2, TstaticTemp, PStaticTemp, zDum, Gamma_Dum, RG)
                             If SolverError = SolverErrorEnum.STMCALC_ERROR Then Return 0
                             OutEnthalpy = OutEnthalpy - 0.5 * adum ^ 2 * Mach_dum ^ 2 / 25036.849038259825
                         End With
