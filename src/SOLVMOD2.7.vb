@@ -23,7 +23,7 @@ Partial Module SOLVMOD2
                 If PipeObj(PipeIndex).OutputFlowPipe >= 0 Then
                     JunctelevationSource = JctObj(PipeObj(PipeIndex).JctIndexAtPipeEnd(CommonConstants.PipeEndEnum.PipeEndJ)).JctElevation(1)
                 Else
-                    JunctelevationSource = JctObj(PipeObj(PipeIndex).JctIndexAtPipeEnd(CommonConstants.PipeEndEnum.PipeEndK)).JctElevation(1)
+                    JunctelevationSource = JctObj(PipeObj(PipeIndex).JctIndexAtPipeEnd(CommonConstants.PipeEndEnum.PipeEndK)).JctElevation(1) - PipeObj(PipeIndex).LengthTotalFeet * PipeObj(PipeIndex).SinePipe
                 End If
                 ' The upstream end is picked by the flow sign: the J-end junction for zero or
                 ' positive flow, the K-end junction otherwise. The midpoint elevation adds half
@@ -704,7 +704,7 @@ Partial Module SOLVMOD2
                     With History(HistoryNumber)
                         ' "H" marks an enthalpy pass, and "C" marks a concentration pass.
                         .HType = "H"
-                        .Flow_Total = TotalFlowIterations
+                        .Flow_Total = TotalFlowIterations + FlowIterations
                         .P_Total = TotalPIterations
                         .TH_Total = TotalTHIterations + THIterations
                         .C_Total = TotalCIterations
