@@ -432,7 +432,7 @@ Partial Module SOLVMOD2
 
     'Don't check it if one pipe is isothermal.
     'the outflow temperatures are undefined (set to -273.1 degrees)
-    If PipeObj(Pipe2).HeatTransferModel = HT.Isothermal Then
+    If PipeObj(Pipe1).HeatTransferModel = HT.Isothermal Or PipeObj(Pipe2).HeatTransferModel = HT.Isothermal Then
         CheckSameEnthalpyInOutPipes = True
         Exit Function
     End If
