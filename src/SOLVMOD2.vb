@@ -341,11 +341,10 @@ Partial Module SOLVMOD2
 
             End If
 
-            If PSpray <> 0 Then
+            If PSpray <> 0 And JctObj(JctNum).JSpray.RSpray > 0 Then
               ' This inverts dp = R*Q*|Q|, so the sign of the flow follows the sign of the
               ' pressure difference. For example, dp = 12 and R = 3 give flow 2, and dp = -12
-              ' gives -2. Taking Abs of the ratio means a negative RSpray still yields a finite
-              ' flow here.
+              ' gives -2. A non-positive RSpray gives zero flow.
               JctObj(JctNum).JSpray.FlowOut = Math.Sign(PSpray) * Math.Sqrt(Math.Abs(PSpray / JctObj(JctNum).JSpray.RSpray))
 
             Else
@@ -733,7 +732,7 @@ Partial Module SOLVMOD2
         STP_DENSITY = STP_PRESSURE / STP_TEMPERATURE / (Z_Estimate * RgEstimate) / 5.40395279239963
         Index_J = 1
         Z_Estimate = Z_Fluid(Index_J, STP_PRESSURE, 491.67, 1.0, True)
-        If SolverError = SolveMod.SolverErrorEnum.STMCALC_ERROR Then Exit Sub
+        If SolverError = SolveMod.SolverErrorEnum.STMCALC_ERROR Then GoTo LineLabel
         ' NORMAL_DENSITY uses the same pressure and Rg, with the temperature replaced by 491.67 on
         ' the same absolute scale.
         NORMAL_DENSITY = STP_PRESSURE / 491.67 / (Z_Estimate * RgEstimate) / 5.40395279239963
@@ -746,7 +745,7 @@ Partial Module SOLVMOD2
 
         Index_J = 1
         Z_Estimate = Z_Fluid(Index_J, STP_PRESSURE, 491.67, 1.0, True)
-        If SolverError = SolveMod.SolverErrorEnum.STMCALC_ERROR Then Exit Sub
+        If SolverError = SolveMod.SolverErrorEnum.STMCALC_ERROR Then GoTo LineLabel
         NORMAL_DENSITY = STP_PRESSURE / 491.67 / (Z_Estimate * RgEstimate) / 5.40395279239963
 
 
