@@ -66,7 +66,7 @@ Partial Friend Class Scenario
                 Next i
                 For i = .NumPipeSlurryParams(InOutFlag) + 1 To 90
                     .PipeSlurryParameters(InOutFlag, i) = 0
-                    .PipeSlurryUnits(InOutFlag, i) = mvarParentVRData.PipeSlurryUnits(InOutFlag, i)
+                    .PipeSlurryUnits(InOutFlag, i) = "None"
                 Next i
 
                 .NumPipeSizingParams(InOutFlag) = mvarParentVRData.NumPipeSizingParams(InOutFlag)
@@ -86,7 +86,7 @@ Partial Friend Class Scenario
                 ' The clearing range ends at the constraint set count in Optimization_Mod, not at
                 ' a fixed bound. The same applies to the junction, pump and valve requirements
                 ' below.
-                For i = .NumPipeDesignRequirements(InOutFlag) To Optimization_Mod.PipeConstraints.NumConstraintSets
+                For i = .NumPipeDesignRequirements(InOutFlag) + 1 To Optimization_Mod.PipeConstraints.NumConstraintSets
                     .PipeDesignRequirements(InOutFlag, i) = 0
                 Next i
             End With
@@ -110,7 +110,7 @@ Partial Friend Class Scenario
                 For i = 1 To .NumJctDesignRequirements(InOutFlag)
                     .JctDesignRequirements(InOutFlag, i) = mvarParentVRData.JctDesignRequirements(InOutFlag, i)
                 Next i
-                For i = .NumJctDesignRequirements(InOutFlag) To Optimization_Mod.JctConstraints.NumConstraintSets
+                For i = .NumJctDesignRequirements(InOutFlag) + 1 To Optimization_Mod.JctConstraints.NumConstraintSets
                     .JctDesignRequirements(InOutFlag, i) = 0
                 Next i
 
@@ -129,7 +129,7 @@ Partial Friend Class Scenario
                 For i = 1 To .NumPumpDesignRequirements(InOutFlag)
                     .PumpDesignRequirements(InOutFlag, i) = mvarParentVRData.PumpDesignRequirements(InOutFlag, i)
                 Next i
-                For i = .NumPumpDesignRequirements(InOutFlag) To Optimization_Mod.PumpConstraints.NumConstraintSets
+                For i = .NumPumpDesignRequirements(InOutFlag) + 1 To Optimization_Mod.PumpConstraints.NumConstraintSets
                     .PumpDesignRequirements(InOutFlag, i) = 0
                 Next i
 
@@ -147,7 +147,7 @@ Partial Friend Class Scenario
                 For i = 1 To .NumValveDesignRequirements(InOutFlag)
                     .ValveDesignRequirements(InOutFlag, i) = mvarParentVRData.ValveDesignRequirements(InOutFlag, i)
                 Next i
-                For i = .NumValveDesignRequirements(InOutFlag) To Optimization_Mod.CVConstraints.NumConstraintSets
+                For i = .NumValveDesignRequirements(InOutFlag) + 1 To Optimization_Mod.CVConstraints.NumConstraintSets
                     .ValveDesignRequirements(InOutFlag, i) = 0
                 Next i
 
