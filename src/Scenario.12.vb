@@ -188,7 +188,7 @@ Partial Friend Class Scenario
                 End With
         End Select
 
-        If SolutionControlSameAsParentSection.AdvancedControls Or CopyLevel = SolutionControlSameAsParentSection.ALL Then
+        If CopyLevel = SolutionControlSameAsParentSection.SolutionMethod Or CopyLevel = SolutionControlSameAsParentSection.ALL Then
             With SolutionControlData.SolutionCtrlInfo
                 .UseRecommendedMethod = mvarParentSolutionCtrl.UseRecommendedMethod
                 .SolutionMethod = mvarParentSolutionCtrl.SolutionMethod
