@@ -503,9 +503,9 @@ CostsRep:      If rewriteinput = True Then Call AddOutputParameterToLists(.NumCo
 
             rewriteinput = False
             ' Junction deltas are compared with the separate parent arrays, not
-            ' mvarParentOutputData, and this test does not look at TempXMS4CData. They are written
-            ' only when the count or some entry differs from the parent's.
-            If NumParentJctDeltas <> NumScenarioJctDeltas Then
+            ' mvarParentOutputData. They are written on a full write, or when the count or some
+            ' entry differs from the parent's.
+            If NumParentJctDeltas <> NumScenarioJctDeltas Or TempXMS4CData Then
                 rewriteinput = True
             Else
                 For i = 1 To NumScenarioJctDeltas
@@ -537,25 +537,25 @@ CostsRep:      If rewriteinput = True Then Call AddOutputParameterToLists(.NumCo
                 For i = 1 To NumScenarioJctDeltas - 1
                     TempString.Append(ScenarioJctDeltas(i).DeltaType & ",")
                 Next i
-                TempString.Append(ScenarioJctDeltas(i).DeltaType)
+                If NumScenarioJctDeltas > 0 Then TempString.Append(ScenarioJctDeltas(i).DeltaType)
                 mvarOutputData.Add("Jct Delta Type", TempString.ToString)
                 TempString.Clear()
                 For i = 1 To NumScenarioJctDeltas - 1
                     TempString.Append(ScenarioJctDeltas(i).JctDeltaUnits & ",")
                 Next i
-                TempString.Append(ScenarioJctDeltas(i).JctDeltaUnits)
+                If NumScenarioJctDeltas > 0 Then TempString.Append(ScenarioJctDeltas(i).JctDeltaUnits)
                 mvarOutputData.Add("Jct Delta Units", TempString.ToString)
                 TempString.Clear()
                 For i = 1 To NumScenarioJctDeltas - 1
                     TempString.Append(ScenarioJctDeltas(i).UpJct & ",")
                 Next i
-                TempString.Append(ScenarioJctDeltas(i).UpJct)
+                If NumScenarioJctDeltas > 0 Then TempString.Append(ScenarioJctDeltas(i).UpJct)
                 mvarOutputData.Add("Jct Delta Upstream", TempString.ToString)
                 TempString.Clear()
                 For i = 1 To NumScenarioJctDeltas - 1
                     TempString.Append(ScenarioJctDeltas(i).DownJct & ",")
                 Next i
-                TempString.Append(ScenarioJctDeltas(i).DownJct)
+                If NumScenarioJctDeltas > 0 Then TempString.Append(ScenarioJctDeltas(i).DownJct)
                 mvarOutputData.Add("Jct Delta Downstream", TempString.ToString)
             End If
 
