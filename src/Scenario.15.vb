@@ -428,6 +428,7 @@ Scenario_Error_Handler_Exit:
 Scenario_Error_Handler:
         ' The error is logged and execution resumes at the exit, so no error reaches the caller.
         WriteToErrorLogFile(Err.Description, Err.Number, New StackFrame(True))
+        If Not Threaded Then FORMMDI.StartThreadedSaveTimers()
 
         Resume Scenario_Error_Handler_Exit
 
