@@ -94,7 +94,7 @@ Partial Friend Class Scenario
             If Not String.IsNullOrEmpty(templst) Then mvarVRData.Add("VRShowOptions", templst)
 
             'AutoRefresh
-            If .AutoRefresh <> mvarParentVRData.AutoRefresh Then
+            If .AutoRefresh <> mvarParentVRData.AutoRefresh Or IsCurrentScenario Then
                 mvarVRData.Add("AutoRefresh", CDecimalWrite(ToSTR(.AutoRefresh)))
             End If
 
@@ -316,6 +316,7 @@ Partial Friend Class Scenario
 
             If WriteAllData Then
                 ' The ids are joined with commas in the current collection's order.
+                tempstr = ""
                 For Each id As Integer In .AnimatePipeTagsDisabled
                     tempstr = tempstr & "," & ToSTR(id)
                 Next
