@@ -240,7 +240,7 @@ DefaultHandler:
 			End If
 			Exit Property
 DefaultHandler:
-            Outputlog(ScenarioGroup.ToString & " (clsScenario:get_ScenarioGroup Property Procedure) " & ErrorToString())
+            Outputlog(ToString() & " (clsScenario:get_ScenarioGroup Property Procedure) " & ErrorToString())
         End Get
         
 	End Property
@@ -618,8 +618,8 @@ DefaultHandler:
                 ReDim Preserve mvarRunCompletionInfo(mvarNumArchiveSets)
                 ReDim Preserve mvarGenOptDataArchive(mvarNumArchiveSets)
                 ReDim Preserve mvarLegArchiveData(GetNumLegsInSolver, mvarNumArchiveSets)
-                ReDim Preserve mvarTransientMessageArchive(mvarNumArchiveSets, TempMessageArchiveSize)
-                ReDim Preserve mvarTransientMessageArchiveJctTag(1, TempMessageArchiveSize)
+                mvarTransientMessageArchive = ResizeArchiveSets(mvarTransientMessageArchive, mvarNumArchiveSets, TempMessageArchiveSize)
+                mvarTransientMessageArchiveJctTag = ResizeArchiveSets(mvarTransientMessageArchiveJctTag, mvarNumArchiveSets, TempMessageArchiveSize)
                 ReDim Preserve mvarTransientMessageArchiveNumber(mvarNumArchiveSets)
                 ReDim Preserve mvarTransientJctExtrapolation(mvarNumArchiveSets)
                 If IsAutomatedSizingUsedAny() Then
@@ -649,15 +649,15 @@ DefaultHandler:
                 ReDim Preserve mvarGenOptDataArchive(mvarNumArchiveSets)
                 ReDim Preserve mvarLegArchiveData(GetNumLegsInSolver, mvarNumArchiveSets)
                 ReDim Preserve mvarTransientMessageArchive(mvarNumArchiveSets, TempMessageArchiveSize)
-                ReDim Preserve mvarTransientMessageArchiveJctTag(1, TempMessageArchiveSize)
+                ReDim Preserve mvarTransientMessageArchiveJctTag(mvarNumArchiveSets, TempMessageArchiveSize)
                 ReDim Preserve mvarTransientMessageArchiveNumber(mvarNumArchiveSets)
                 ReDim Preserve mvarTransientJctExtrapolation(mvarNumArchiveSets)
                 If IsAutomatedSizingUsedAny() Then
                     ReDim Preserve mvarOptJctArchiveData(MaxJctIndex, mvarNumArchiveSets)
                     ReDim Preserve mvarOptPipeArchiveData(MaxPipeIndex, mvarNumArchiveSets)
                 End If
-                ReDim mvarCostJctArchiveData(MaxJctIndex, 1)
-                ReDim mvarCostPipeArchiveData(MaxPipeIndex, 1)
+                ReDim Preserve mvarCostJctArchiveData(MaxJctIndex, mvarNumArchiveSets)
+                ReDim Preserve mvarCostPipeArchiveData(MaxPipeIndex, mvarNumArchiveSets)
                 If GSCManager.NumVariables > 0 Then
                     ReDim Preserve mvarGSCVariableArchiveData(GSCManager.NumVariables, mvarNumArchiveSets)
                 Else
@@ -811,6 +811,17 @@ DefaultHandler:
     mvarMsgMgrArchiveLines.Clear()
         MessageManager.saveMsgs(mvarMsgMgrArchiveLines)
     End Sub
+
+    Private Shared Function ResizeArchiveSets(Of T)(ByVal Source As T(,), ByVal NumSets As Integer, ByVal Size As Integer) As T(,)
+        Dim Result(NumSets, Size) As T
+        Dim s, m As Integer
+        For s = 0 To Math.Min(NumSets, Source.GetUpperBound(0))
+            For m = 0 To Math.Min(Size, Source.GetUpperBound(1))
+                Result(s, m) = Source(s, m)
+            Next m
+        Next s
+        Return Result
+    End Function
 
     ''' <summary>
     ''' The reverse of ArchiveData: puts archive set SetNumber back into the solver legs, the
