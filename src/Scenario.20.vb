@@ -447,8 +447,8 @@ ERR1:
                         GetScenarioOptDataText = ScenarioCostSettings.SystemLife & " " & ScenarioCostSettings.SystemLifeUnits
                     Case 7
                         GetScenarioOptDataText = ToSTR(ScenarioCostSettings.InterestRate) & " " & ScenarioCostSettings.RatePerPeriod
-                        GetScenarioOptDataText = ToSTR(ScenarioCostSettings.InflationRate) & " " & ScenarioCostSettings.RatePerPeriod
-                        GetScenarioOptDataText = ToSTR(ScenarioCostSettings.MaxInitialCost) & " " & ScenarioCostSettings.MaxInitialCostUnits
+                        GetScenarioOptDataText = GetScenarioOptDataText & ", " & ToSTR(ScenarioCostSettings.InflationRate) & " " & ScenarioCostSettings.RatePerPeriod
+                        GetScenarioOptDataText = GetScenarioOptDataText & ", " & ToSTR(ScenarioCostSettings.MaxInitialCost) & " " & ScenarioCostSettings.MaxInitialCostUnits
                 End Select
             End If
         End With
