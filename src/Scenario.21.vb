@@ -572,6 +572,7 @@ ChangeJctDeltaTags_Error:
     Friend Function RenameScenarioGroup(ByVal OldGroupName As String, ByVal NewGroupName As String, ByVal GroupType As Group_Cls.grouptypeEnum, ByVal MasterRegistryAction As Integer) As Boolean
 
         Dim ScenGroupIndex, MasterRegIndex, MasterOldGroupIndex, MasterNewGroupIndex, thisscenario, childscenario As Integer
+        Dim GroupArrayIndex As Integer
 
         ScenGroupIndex = 0
         ScenGroupIndex = GetScenarioGroupIndex(OldGroupName, GroupType)
@@ -584,20 +585,21 @@ ChangeJctDeltaTags_Error:
             Exit Function
         End If
 
-        ScenGroupIndex = 0
+        GroupArrayIndex = ScenGroupIndex
+        ScenGroupIndex = -1
         For MasterRegIndex = 0 To NumScenarioGroupDataLines - 1
             If mvarScenarioGroupDataGroupName(MasterRegIndex) = OldGroupName Then
                 ScenGroupIndex = MasterRegIndex
                 Exit For
             End If
         Next MasterRegIndex
-        If ScenGroupIndex > 0 Then
+        If ScenGroupIndex > -1 Then
             mvarScenarioGroupDataGroupName(ScenGroupIndex) = NewGroupName
             If MasterRegistryAction = 3 Then
                 mvarScenarioGroupDataLine(ScenGroupIndex) = "NEW"
                 mvarScenarioGroupDataLine(ScenGroupIndex) += "," & mvarScenarioGroupDataGroupName(ScenGroupIndex)
                 mvarScenarioGroupDataLine(ScenGroupIndex) += "," & mvarScenarioGroupDataGroupType(ScenGroupIndex)
-                mvarScenarioGroupDataLine(ScenGroupIndex) += "," & mvarScenarioGroup(ScenGroupIndex).BuildData()
+                mvarScenarioGroupDataLine(ScenGroupIndex) += "," & mvarScenarioGroup(GroupArrayIndex).BuildData()
             Else
                 ' Positions 1 and 3 of the comma-separated line are both set to the new name; all
                 ' other fields keep their text.
