@@ -214,6 +214,7 @@ Partial Friend Class Scenario
 
                 mvarGeneralDataArchive(ArchiveSetIndex) = .GeneralDataArchive(ArchiveSetIndex)
                 mvarSpecialValveChange(ArchiveSetIndex) = .SpecialValveChange(ArchiveSetIndex)
+                mvarRunCompletionInfo(ArchiveSetIndex) = .mvarRunCompletionInfo(ArchiveSetIndex)
                 If IsAutomatedSizingUsedAny() Then mvarGenOptDataArchive(ArchiveSetIndex) = .GenOptDataArchive(ArchiveSetIndex)
 
                 For ItemIndex = 1 To mvarNumArchiveLegs
@@ -371,7 +372,7 @@ Partial Friend Class Scenario
 
             'Don't clear the other scenario group data so not necessary to create another collection just to copy over
             Me.ClearScenarioGroupDataLines()
-            For i = 1 To Me.NumScenarioGroupDataLines
+            For i = 0 To .NumScenarioGroupDataLines - 1
                 mvarScenarioGroupDataLineTitle.Add(item:=.ScenarioGroupDataLineTitle(i))
                 mvarScenarioGroupDataLine.Add(item:=.ScenarioGroupDataLine(i))
                 mvarScenarioGroupDataOperation.Add(item:=.ScenarioGroupDataOperation(i))
