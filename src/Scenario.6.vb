@@ -125,13 +125,14 @@ Partial Friend Class Scenario
             End If
         End If
 
-        ' Each pass overwrites FORMMDI(2), so only the result for the last project fluid is kept.
+        ' A project fluid whose library reference is missing sets FORMMDI(2) to False and ends the loop.
         ' With no project fluids, the checklist value set earlier stays.
         For CurFluid = 1 To SystemData.NumberOfProjectFluids
             Select Case SystemData.ProjectFluid(CurFluid).FluidType
                 Case fltLibraryCP_Multi, fltLibraryCP_Fixed
                     If FluidIRsNotFound.Contains(SystemData.ProjectFluid(CurFluid).CPFluid_IR) Then
                         FORMMDI(2) = False
+                        Exit For
                     Else
                         FORMMDI(2) = IsFluidAllDefined()
                     End If
