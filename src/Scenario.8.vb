@@ -582,7 +582,7 @@ ErrHandler:
 		If ScenarioNum = 1 Then
 			LabelText = "[GROUP SETTINGS]"
 			Call NEWLoadHeadingData(FileNum, LabelText, NumValues, False, False, DoNotMakeEntryInChangeFile)
-			If NumScenarioGroupDataLines = 0 Then
+			If NumValues = 0 Then
 				LabelText = "[GROUP SETTINGS -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Me.Name & "]"
 				Call NEWLoadHeadingData(FileNum, LabelText, NumValues, False, False, DoNotMakeEntryInChangeFile)
 			End If
