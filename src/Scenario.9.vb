@@ -123,8 +123,8 @@ Partial Friend Class Scenario
 	''' <remarks></remarks>
 	Friend Function ConvertScenarioVRColorMapToColorMapLayer() As Graphics.ColorMapInfo
 
-		' The key is detected case-insensitively here, but the Select Case below matches the exact
-		' upper-case keys.
+		' The key is detected case-insensitively here, and the Select Case below matches the
+		' upper-cased keys.
 		If mvarVRData.Keys.Any(Function(x) x.ToUpper = "VRCOLORMAPPARAM1") Then
 
 			Dim mvarColorMap As New Graphics.ColorMapInfo
@@ -136,7 +136,7 @@ Partial Friend Class Scenario
 
 			'loop through all VR color map properties and add their operations to the color map
 			For Each ValueKey As String In mvarVRData.Keys
-				Select Case ValueKey
+				Select Case ValueKey.ToUpper
 					Case "VRCOLORMAPPARAM1"
 						'split into params and units
 						mvarColorMap.ParamID = CInt(mvarVRData(ValueKey).Replace(" ", "").Split(",")(0))
@@ -363,26 +363,26 @@ Partial Friend Class Scenario
 
 		If OrigFileAppNum = appNumbers.appNumberFathom Or OrigFileAppNum = appNumbers.appNumberArrow Then
 			If XTSEnabled = False Then
-				' Contains is case-sensitive, so this only matches upper-case keys.
-				If FileKey.Contains("TRANSIENT") Then Return False
+				' The key is upper-cased first, so mixed-case keys match too.
+				If FileKey.ToUpper.Contains("TRANSIENT") Then Return False
 			End If
 		End If
 
 		If OrigFileAppNum = appNumbers.appNumberFathom Or OrigFileAppNum = appNumbers.appNumberArrow Then
 			If ANSEnabled = False Then
-				If FileKey = "VRPIPESIZINGOUTPUT" Or FileKey = "VRTRANSIENTPIPESIZINGOUTPUT" Then Return False
+				If FileKey.ToUpper = "VRPIPESIZINGOUTPUT" Or FileKey.ToUpper = "VRTRANSIENTPIPESIZINGOUTPUT" Then Return False
 			End If
 		End If
 
 		If OrigFileAppNum = appNumbers.appNumberFathom Or OrigFileAppNum = appNumbers.appNumberImpulse Then
 			If SSLEnabled = False Then
-				If FileKey = "VRPIPESLURRYOUTPUT" Or FileKey = "VRTRANSIENTPIPESLURRYOUTPUT" Then Return False
+				If FileKey.ToUpper = "VRPIPESLURRYOUTPUT" Or FileKey.ToUpper = "VRTRANSIENTPIPESLURRYOUTPUT" Then Return False
 			End If
 		End If
 
 		' This check applies whatever application saved the file.
 		If IsHeatTransferModeled() = False Then
-			If FileKey = "VRPIPEHEATTRANSFEROUTPUT" Or FileKey = "VRTRANSIENTPIPEHEATTRANSFEROUTPUT" Then Return False
+			If FileKey.ToUpper = "VRPIPEHEATTRANSFEROUTPUT" Or FileKey.ToUpper = "VRTRANSIENTPIPEHEATTRANSFEROUTPUT" Then Return False
 		End If
 
 		' Keys not excluded by any module check are kept.
