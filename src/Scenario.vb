@@ -381,12 +381,12 @@ Partial Friend Class Scenario
           NumRows = .NumAddLosses
           For LossIndex = 1 To NumRows
             ' Only rows with a zero library index are candidates. A candidate is listed unless its
-            ' LossID is zero and that zero also equals one of the categories in the Select, in
+            ' LossID is zero and its category is one of the categories in the Select, in
             ' which case it is left out of the report.
             If .LossIndex(LossIndex) = 0 Then 'this is a customer losse which is not defined
               UndefinedLoss = False
               If .LossID(LossIndex) = 0 Then 'the user did not add an ID when creating this coefficent
-                Select Case .LossID(LossIndex)
+                Select Case .LossCategory(LossIndex)
                   Case FittingLossItem.addlossCatEnum.Pig, FittingLossItem.addlossCatEnum.Screen, FittingLossItem.addlossCatEnum.Obstruction, FittingLossItem.addlossCatEnum.addlossCatOrifice, FittingLossItem.addlossCatEnum._ATMOS
                     UndefinedLoss = True
                 End Select
@@ -467,6 +467,7 @@ Partial Friend Class Scenario
         ' Cancel returns -1 at once. The valve check is skipped, and the message form hidden above
         ' is not made visible again here. A caller reads -1 as "stop loading the model or
         ' scenario".
+        ModInfoFormVar.Dispose()
         Return (-1)
       End If
       '7/26/2022 This Code for erasing theu user custom loss ONLY works for partially defined custom losses
@@ -589,6 +590,7 @@ Partial Friend Class Scenario
       End With
       Cursor.Current = OrigCursor
       If ResponseCode = System.Windows.Forms.DialogResult.Cancel Then
+        ModInfoFormVar.Dispose()
         Return (-1)
       End If
 
@@ -618,6 +620,7 @@ Partial Friend Class Scenario
         FormGlobalMesssage.Refresh()
       End If
     End If
+    ModInfoFormVar.Dispose()
     Return (0)
 
   End Function
