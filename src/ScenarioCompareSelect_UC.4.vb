@@ -333,7 +333,7 @@ Partial Public Class ScenarioCompareSelect_UC
         ElseIf OPT_MyBranch.Enabled AndAlso OnlyAncestorsChecked() Then
             '--Only ancestors are selected switch to my branch
             Me.OPT_MyBranch.Checked = True
-            OPT_MeVParent_CheckedChanged(Nothing, Nothing)
+            OPT_MyBranch_CheckedChanged(Nothing, Nothing)
             RetainTreeSelections = False
         Else
             Me.OPT_Custom.Checked = True
