@@ -483,7 +483,7 @@ Partial Public Class ScenarioCompareSelect_UC
         Dim PipeTag As Integer
         Dim index As Integer
 
-        Dim SpecialSearchForm As New SelectSpecial_Form(False)
+        Using SpecialSearchForm As New SelectSpecial_Form(False)
         With SpecialSearchForm
             .AllowOnlyObjType = 2 'pipeType
             'Fill in the SpecialSearchForm with data from this tab's LST_ShowPipes (personal checked vars are getting wiped out during this process)
@@ -513,6 +513,7 @@ Partial Public Class ScenarioCompareSelect_UC
                 End If
             Next
         End With
+        End Using
         UpdateObjectSelectionCount()
 
     End Sub
@@ -567,7 +568,7 @@ Partial Public Class ScenarioCompareSelect_UC
         Dim JctTag As Integer
         Dim index As Integer
 
-        Dim SpecialSearchForm As New SelectSpecial_Form(False)
+        Using SpecialSearchForm As New SelectSpecial_Form(False)
         With SpecialSearchForm
             'NOTE:  THIS FORM in GLOBAL ENV GOT CHANGED TO AN OVERLOADED FUNCTION FOR THIS FORM TO NOT DISPLAY, OR OPERATE
             .AllowOnlyObjType = 1
@@ -598,6 +599,7 @@ Partial Public Class ScenarioCompareSelect_UC
                 End If
             Next
         End With
+        End Using
         UpdateObjectSelectionCount()
 
     End Sub
