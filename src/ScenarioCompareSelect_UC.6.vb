@@ -526,7 +526,7 @@ Partial Public Class ScenarioCompareSelect_UC
             cSelectDescendants.Enabled = False
             ' Branch covers both ancestors and descendants. It is disabled only when the scenario
             ' has neither a parent nor children.
-            If cSelectParent.Enabled = False Then cSelectBranch.Enabled = False
+            cSelectBranch.Enabled = cSelectParent.Enabled
             cSelectChildren.Enabled = False
         End If
         Dim SiblingsDict As Dictionary(Of Integer, String) = ComponentData.ScenarioMgr.GetScenarioSiblingsDictionary(iScenario, False)
