@@ -1208,9 +1208,12 @@ Friend Class PipeMaterial
 
         ' don't write some pipe materials, if the data is from the database
         ' avoid writing data from the database
-        NumFric = NumFrictionDataSets(BuildDBIndex, OriginMST)
-        ' With BuildDBIndex below 0 these counts are the totals for all databases and origins.
-        NumInsul = NumInsulationDataSets(BuildDBIndex, OriginMST)
+        For FricIndex = 1 To mvarNumFrictionDataSets
+            If (mvarFrictionSourceDBIndex(FricIndex) = BuildDBIndex Or BuildDBIndex = -1) And (mvarFrictionDataStructureOrigin(FricIndex) = OriginMST Or OriginMST = -1) Then NumFric = NumFric + 1
+        Next FricIndex
+        For InsulIndex = 1 To mvarNumInsulationDateSets
+            If (mvarInsulationSourceDBIndex(InsulIndex) = BuildDBIndex Or BuildDBIndex = -1) And (mvarInsulationDataStructureOrigin(InsulIndex) = OriginMST Or OriginMST = -1) Then NumInsul = NumInsul + 1
+        Next InsulIndex
         ' Nothing is written unless this database and origin filter matches a friction or
         ' insulation set, or a default was set by the user. An empty result also drops the
         ' physical properties and raw data for this material.
