@@ -29,6 +29,7 @@ Partial Module ModelData_Mod
                     If AddLossMgr.GetAddLossCatText(FittingLossItem.addlossCatEnum.addlossCatSpecial, ALPipe.LossID(i)) = AddLossTypes(Column) Then
                         Quantity += ALPipe.Quantity(i)
                         SpecialAddLossK = ALPipe.CalcSpecialAddLoss(i)
+                        If ALPipe.LossID(i) = 801 And SpecialAddLossK = -1 Then SpecialAddLossK = 0
                         SumK += SpecialAddLossK
                     End If
                 ElseIf AddLossMgr.AddLossItem(ALPipe.LossIndex(i)).AddLossType = AddLossTypes(Column) Then
