@@ -187,4 +187,16 @@ Public Class PipeEditTests
         Assert.That(Saved.List1, [Is].EqualTo({"AB000002_1", "AB000007"}))
     End Sub
 
+    ' Issue 72 (PipeFittingLoss.vb): a special dynamic-K entry (ID 801) adds nothing to the pipe's
+    ' K, so a static K of 2.5 beside it stays 2.5.
+    <Test>
+    Public Sub SpecialDynamicKEntryLeavesPipeKUnchanged()
+        BuildOnePipeModel()
+        With PipeObj(1).AddLossObj
+            .AddNewLoss(FittingLossItem.addlossCatEnum.addlossCatSpecial, 800, 1, 2.5F, -1, 0)
+            .AddNewLoss(FittingLossItem.addlossCatEnum.addlossCatSpecial, 801, 1, 0, 0, 0)
+        End With
+        Assert.That(PipeObj(1).AddLossK(False), [Is].EqualTo(2.5).Within(0.001))
+    End Sub
+
 End Class
