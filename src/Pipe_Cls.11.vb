@@ -858,7 +858,7 @@ Partial Friend Class Pipe_Cls
 				Case 131
 					If UnitsExist(ModulusElasticityUnits) Then
 						tempstr.Append(vbTab & ToSTR(ModulusElasticity))
-						tempstr.Append(vbTab & GetCustomDisplayUnit(10, ModulusElasticityUnits))
+						tempstr.Append(vbTab & GetCustomDisplayUnit(12, ModulusElasticityUnits))
 					Else
 						tempstr.Append(vbTab & vbTab)
 					End If
