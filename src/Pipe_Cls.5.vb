@@ -536,7 +536,7 @@ Partial Friend Class Pipe_Cls
                                     CheckFlag = AddCheckBoxGridRow(GEGrid, "Heat Trace Power per Length", NoneText, 0, 147, "", False, "")
                                 End If
                                 If UnitsExist(NumTurnsPerLenUnits) Then
-                                    CheckFlag = AddCheckBoxGridRow(GEGrid, "Number Turns per Length", (CStr(NumTurnsPerLen) & " turns/" & GetCustomDisplayUnit(14, NumTurnsPerLenUnits)), 0, 148, "", False, "")
+                                    CheckFlag = AddCheckBoxGridRow(GEGrid, "Number Turns per Length", (CStr(NumTurnsPerLen) & " turns/" & GetCustomDisplayUnit(0, NumTurnsPerLenUnits)), 0, 148, "", False, "")
                                 Else
                                     CheckFlag = AddCheckBoxGridRow(GEGrid, "Number Turns per Length", NoneText, 0, 148, "", False, "")
                                 End If
