@@ -879,7 +879,7 @@ Partial Friend Class Pipe_Cls
             Case Model_Data_ID.VM_NumTurnsPerLen
                 If HeatTransferModel = HT.Convection_HeatTrace Then
                     If UnitsExist(NumTurnsPerLenUnits) Then
-                        GetMDParameterValue = CStr(Me.NumTurnsPerLen & " turns/" & GetCustomDisplayUnit(UnitFamilies.Flux, CStr(NumTurnsPerLenUnits)))
+                        GetMDParameterValue = CStr(Me.NumTurnsPerLen & " turns/" & GetCustomDisplayUnit(UnitFamilies.Length, CStr(NumTurnsPerLenUnits)))
                     Else
                         GetMDParameterValue = CStr("Undefined")
                     End If
