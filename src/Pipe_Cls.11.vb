@@ -827,7 +827,7 @@ Partial Friend Class Pipe_Cls
 						If UnitsExist(NumTurnsPerLenUnits) Then
 							' The unit is prefixed with "turns/", giving a cell such as "turns/"
 							' plus the length unit.
-							tempstr.Append(vbTab & CStr(NumTurnsPerLen) & vbTab & "turns/" & GetCustomDisplayUnit(14, NumTurnsPerLenUnits))
+							tempstr.Append(vbTab & CStr(NumTurnsPerLen) & vbTab & "turns/" & GetCustomDisplayUnit(0, NumTurnsPerLenUnits))
 						Else
 							tempstr.Append(vbTab & vbTab)
 						End If
