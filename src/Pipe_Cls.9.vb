@@ -702,7 +702,7 @@ Partial Friend Class Pipe_Cls
 					End If
 				Else
 					PipeArea = Cst_zero
-					mvarIDFeet = 0.0#
+					IDFeet = Cst_zero
 				End If
 				' This section is not reduced for insulation, so the reduced values equal the full
 				' ones.
@@ -720,8 +720,10 @@ Partial Friend Class Pipe_Cls
 					Else
 						ReducedIDFeet = 0
 					End If
-					DuctWidthFeet = mvarSolverDuctWidthFeet
-					DuctHeightFeet = mvarSolverDuctHeightFeet
+					If LocalDiaChangeType = diaChangeEnum.diaSolver Then
+						DuctWidthFeet = mvarSolverDuctWidthFeet
+						DuctHeightFeet = mvarSolverDuctHeightFeet
+					End If
 					PipeArea = DuctWidthFeet * DuctHeightFeet
 					Circumference = 2 * DuctWidthFeet + 2 * DuctHeightFeet
 					If Circumference > 0 Then
