@@ -63,6 +63,19 @@ Public Class PipeEditTests
         Assert.That(Copy.BuildData().Split(","c).Length, [Is].EqualTo(Record.Split(","c).Length))
     End Sub
 
+    ' Issue 72 (Pipe_Cls.18.vb): a pipe's notes ending in a space read back as written, and the
+    ' field after them keeps its place.
+    <Test>
+    Public Sub PipeNotesEndingInSpaceReadBack()
+        BuildOnePipeModel()
+        PipeObj(1).Notes = "Near the pump "
+        Dim Record As String = PipeObj(1).BuildData()
+        Dim Copy As New Pipe_Cls
+        Assert.That(RunWithDialogs(Sub() Copy.ParseData(Record, appNumbers.appNumberCurrent, 0)).Messages, [Is].Empty)
+        Assert.That(Copy.Notes, [Is].EqualTo("Near the pump"))
+        Assert.That(Copy.DesignFactorHeatTransfer, [Is].EqualTo(PipeObj(1).DesignFactorHeatTransfer))
+    End Sub
+
     ' Issue 25 (2): Edit > Global Pipe Edit applies a length set in the template pipe's window to
     ' the pipes chosen, and leaves the others.
     <Test>
