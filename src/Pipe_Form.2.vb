@@ -344,7 +344,7 @@ Partial Friend Class Pipe_Form
             PipeObj(0) = Nothing
             PipeObj(0) = New Pipe_Cls
             'start with current pipe
-            If IsAutomatedSizingUsedAny() Then TransferOptimizationData()
+            If Not IsAutomatedSizingUsedAny() Then TransferOptimizationData()
 
 
             'this routine does not call transform so use the transformed pipe data
