@@ -321,22 +321,23 @@ Friend Class PrintPageConfig_Form
                 Dim FN As Integer = FreeFile()
 
                 FileOpen(FN, FileName, OpenMode.Input)
+                Try
+                    Dim section, sLabel As String
+                    Dim indexnum As Integer
+                    Dim success As Boolean
 
-                Dim section, sLabel As String
-                Dim indexnum As Integer
-                Dim success As Boolean
+                    section = DatabaseObj(1).GetDBSectionHeader(23, False)
+                    success = False
+                    Dim bc_fromOlderVersion As Boolean = False
+                    LoadHeadingData(FN, section, indexnum, success, bc_fromOlderVersion)
 
-                section = DatabaseObj(1).GetDBSectionHeader(23, False)
-                success = False
-                Dim bc_fromOlderVersion As Boolean = False
-                LoadHeadingData(FN, section, indexnum, success, bc_fromOlderVersion)
-
-                ' Config data is read only when LoadHeadingData reports a positive index.
-                If indexnum > 0 Then
-                    PrintPageConfigRead(sLabel)
-                End If
-
-                FileClose(FN)
+                    ' Config data is read only when LoadHeadingData reports a positive index.
+                    If indexnum > 0 Then
+                        PrintPageConfigRead(sLabel)
+                    End If
+                Finally
+                    FileClose(FN)
+                End Try
 
                 ' The loaded settings are taken from the shared table and cloned for editing.
                 config = PrintPageConfigs(FORMMDI.PrimaryWindowActive).Clone()
@@ -383,19 +384,22 @@ Friend Class PrintPageConfig_Form
             Dim hold As AFTPageConfig = PrintPageConfigs(FORMMDI.PrimaryWindowActive).Clone()
             PrintPageConfigs(FORMMDI.PrimaryWindowActive) = config.Clone
 
-            ' Open File
-            Dim SW As New StreamWriter(FD.FileName, False, System.Text.Encoding.Default)
+            Dim SW As StreamWriter = Nothing
+            Try
+                ' Open File
+                SW = New StreamWriter(FD.FileName, False, System.Text.Encoding.Default)
 
-            ' Print heading
-            SW.WriteLine(AppNameVer & "PrintPageConfig")
+                ' Print heading
+                SW.WriteLine(AppNameVer & "PrintPageConfig")
 
-            ' Print print page configuration data
-            SW.WriteLine(DatabaseObj(1).GetDBSectionHeader(23, False))
-            SavePrintPageConfig(SW)
+                ' Print print page configuration data
+                SW.WriteLine(DatabaseObj(1).GetDBSectionHeader(23, False))
+                SavePrintPageConfig(SW)
+            Finally
+                If SW IsNot Nothing Then SW.Close()
 
-            SW.Close()
-
-            PrintPageConfigs(FORMMDI.PrimaryWindowActive) = hold.Clone
+                PrintPageConfigs(FORMMDI.PrimaryWindowActive) = hold.Clone
+            End Try
 
             Cursor.Current = Cursors.Default
         End If
