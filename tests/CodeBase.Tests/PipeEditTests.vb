@@ -212,4 +212,31 @@ Public Class PipeEditTests
         Assert.That(PipeObj(1).AddLossK(False), [Is].EqualTo(2.5).Within(0.001))
     End Sub
 
+    ' Issue 72 (Pipe_Form.3.vb): with the final length blank, showing the elevation graph in
+    ' length-along-pipe mode keeps the lengths and elevations entered in the grid.
+    <Test>
+    Public Sub ElevationGraphKeepsGridWhenFinalLengthBlank()
+        BuildOnePipeModel()
+        Dim Cells As String = Nothing
+        Dim Log = RunWithDialogs(Sub() FORMWorkspace.LIN_Pipe_DblClick(1, 0, 1),
+            Function(F)
+                If TypeOf F Is QuickGraph_Form Then F.Close() : Return True
+                Dim P = TryCast(F, Pipe_Form)
+                If P Is Nothing Then Return False
+                P.OPT_LengthAlongPipe.Checked = True
+                With P.GRD_PipeElev
+                    If .Rows < 3 Then .Rows = 3
+                    .TextMatrix(1, 1) = "10"
+                    .TextMatrix(1, 2) = "5"
+                    .TextMatrix(.Rows - 1, 1) = ""
+                    AnswerNested(Sub() GetType(Pipe_Form).GetMethod("BTN_ShowElevGraph_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(P, {P.BTN_ShowElevGraph, EventArgs.Empty}))
+                    Cells = .TextMatrix(1, 1) & "," & .TextMatrix(1, 2)
+                End With
+                P.BTN_Cancel.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Cells, [Is].EqualTo("10,5"))
+    End Sub
+
 End Class
