@@ -266,15 +266,15 @@ Partial Friend Class PumpSuggestForm
             'get the section if there is an equal sign in the data line
             Intellidef = DataFileLine(i)
 
-            ' Each line must contain "<" and either "=" or ">", otherwise Substring throws. The
-            ' header runs from "<" through "=", or through ">" when there is no "=", so "<Point>"
-            ' yields "<Point>".
+            ' A line without "<" ahead of its "=" or ">", such as a blank line, gives no header
+            ' and is skipped. The header runs from "<" through "=", or through ">" when there is
+            ' no "=", so "<Point>" yields "<Point>".
             Pos1 = Intellidef.IndexOf("<")
             Pos2 = Intellidef.IndexOf("=") + 1
             If Pos2 = 0 Then
                 Pos2 = Intellidef.IndexOf(">") + 1
             End If
-            DataSectionHeader = Intellidef.Substring(Pos1, Pos2 - Pos1)
+            DataSectionHeader = If(Pos1 < 0 Or Pos2 <= Pos1, "", Intellidef.Substring(Pos1, Pos2 - Pos1))
 
             DataSectionHeader = CDecimalRead(DataSectionHeader)
 
