@@ -50,7 +50,7 @@ Partial Friend Class ControlValve
                 ElseIf JctObj(ParentJctIndex).PipeNumber(2) <> 0 Then
                     p2 = PipeIndexFromTag(JctObj(ParentJctIndex).PipeNumber(2))
                 End If
-                If p2 <> 0 Then Rho2 = PipeObj(p2).OutputRhoStatic(2)
+                If p2 <> 0 Then Rho2 = PipeObj(p2).OutputRhoStatic(1)
             End If
             If Rho2 <= 0 Then Rho2 = 0.07
         End If
