@@ -396,7 +396,7 @@ Partial Friend Class Pump
                         ' Zero efficiency gives zero power instead of dividing.
                         If tmpEfficiency > 0 Then
                             HPIDEAL = CalcCompressorIdealPower(ParentJctIndex, False, uk2, False)
-                            CalcPower = HPIDEAL / tmpEfficiency
+                            CalcPower = HPIDEAL / (tmpEfficiency / 100.0#)
 
                         Else
                             CalcPower = 0
