@@ -310,6 +310,7 @@ ByRef xMax As Single, ByRef XMin As Single, ByRef NumPoints As Integer, Optional
     Public Function GetBitmap() As Bitmap
         Dim ms As MemoryStream = New System.IO.MemoryStream
         MyBase.ExportToImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
+        ms.Position = 0
         Return CType(System.Drawing.Image.FromStream(ms), Bitmap)
     End Function
     ''' <summary>
