@@ -911,6 +911,7 @@ Module Printer_Mod
         Dim img As New Northwoods.Go.GoImage
         Dim ms As New IO.MemoryStream
         LocalGraph.ExportToImage(ms, Drawing.Imaging.ImageFormat.Png)
+        ms.Position = 0
 
         ' Image.FromStream needs the stream kept open for the life of the image, so ms is left
         ' open here.
