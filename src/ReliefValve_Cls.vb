@@ -385,7 +385,7 @@ Partial Friend Class ReliefValve
             SteadyUnitsString = ParameterData.PreferredUnits(UnitsTypeEnum.UnitsTypeXPercentTrans)
 
             If ((ParentObj.SpecialCondition = CurveSpCondEnum.CurveSpCondOpen) And tempstrTransient2Active) Then
-                FirstXValue = Me.TransientData(0).XValue(0)
+                FirstXValue = Me.TransientData(1).XValue(1)
             Else
                 FirstXValue = Me.TransientData(0).XValue(1)
             End If
