@@ -110,7 +110,7 @@ Partial Friend Class Screen_Form
                             Me.GRD_LossMultiplier.set_TextMatrix(i, 3, "")
                         End If
                     End If
-                    If .YValue(i, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(i, 3) > GetSpecialOutputFlags(0, True) Then
                         Me.GRD_LossMultiplier.set_TextMatrix(i, 4, ToSTR(.YValue(i, 3)))
                     Else
                         Me.GRD_LossMultiplier.set_TextMatrix(i, 4, "")
