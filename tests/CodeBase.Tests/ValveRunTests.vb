@@ -108,7 +108,8 @@ Public Class ValveRunTests
                                                       End Sub, Log), [Is].True)
         RunToCompletion("CompressorRun")
         Dim Inlet = J2Value(AFTAPIParameters.APIParamJunctionCommonOutput.PressureStaticInlet, "psia")
-        Assert.That(J2Value(AFTAPIParameters.APIParamJunctionCommonOutput.PressureStaticOutlet, "psia") - Inlet, [Is].EqualTo(20).Within(0.5).Percent)
+        ' The window's default rise is a stagnation rise (Stagnation 0).
+        Assert.That(J2Value(AFTAPIParameters.APIParamJunctionCommonOutput.PressureStagnationOutlet, "psia") - J2Value(AFTAPIParameters.APIParamJunctionCommonOutput.PressureStagnationInlet, "psia"), [Is].EqualTo(20).Within(0.5).Percent)
         Assert.That(Inlet, [Is].EqualTo(84.0).Within(0.5).Percent)
         Assert.That(PipeValue(2, AFTAPIParameters.APIParamPipeOutput.PressureStaticInlet, "psia"), [Is].EqualTo(104.0).Within(0.5).Percent)
         Assert.That(PipeValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"), [Is].EqualTo(4.48).Within(0.5).Percent)
