@@ -168,4 +168,35 @@ Public Class AnalysisSetupTests
         Assert.That(Copy.ProjectFluid(1).FluidName, [Is].EqualTo("Bayer Liquor"))
     End Sub
 
+    ' Same as Parent for a child scenario's Iterations section (shown, then its menu item) resets
+    ' relaxation and iterations only: the child's own solution method is kept on OK.
+    <Test>
+    Public Sub IterationsSameAsParentKeepsTheChildsSolutionMethod()
+        PipeEditTests.BuildOnePipeModel()
+        Try
+            Dim Api As New AFTAPI.AFTAPIService
+            Dim BasePath As String = ScenarioMgr.Scenario(1).FullPath
+            Assert.That(Api.AFTAPICreateScenario(BasePath, "Child"), Does.Not.StartWith("Error"))
+            Assert.That(Api.AFTAPISetScenario(BasePath & ScenarioMgr.ScenarioPathSeparator & "Child"), Does.Not.StartWith("Error"))
+            Dim Method As Integer = If(ComponentData.SolutionData.SolutionMethod = 5, 4, 5)
+            ComponentData.SolutionData.SolutionMethod = Method
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Analysis_SolutionControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is AnalysisSetup_Form Then Return False
+                    Dim Header As Label = F.Controls.Find("AccordionControl", True)(0).Controls.OfType(Of Label)().First(Function(L) L.Text.Trim() = "Iterations")
+                    GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Header, {EventArgs.Empty})
+                    Dim Item As ToolStripItem = CType(F, AnalysisSetup_Form).mSameAsParent.Items.OfType(Of ToolStripMenuItem)().
+                        SelectMany(Function(G) G.DropDownItems.OfType(Of ToolStripItem)()).First(Function(I) I.Text = "Iterations")
+                    GetType(ToolStripDropDownItem).GetMethod("OnDropDownItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Item.OwnerItem, {New ToolStripItemClickedEventArgs(Item)})
+                    CType(F.Controls.Find("BTN_OK", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(ComponentData.SolutionData.SolutionMethod, [Is].EqualTo(Method))
+        Finally
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+        End Try
+    End Sub
+
 End Class
