@@ -427,6 +427,7 @@ Module Printer_Mod
                     Dim bm As New Bitmap(rect.Width, rect.Height, Drawing.Imaging.PixelFormat.Format32bppRgb)
                     Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bm)
                     g.CopyFromScreen(CInt(loc.X), CInt(loc.Y), 0, 0, rect.Size, CopyPixelOperation.SourceCopy)
+                    g.Dispose()
 
 
                     System.Windows.Forms.Application.DoEvents()
@@ -514,6 +515,8 @@ Module Printer_Mod
                         End Select
 
                     End If
+
+                    bm.Dispose()
 
                 End If
 
@@ -908,6 +911,7 @@ Module Printer_Mod
         Dim img As New Northwoods.Go.GoImage
         Dim ms As New IO.MemoryStream
         LocalGraph.ExportToImage(ms, Drawing.Imaging.ImageFormat.Png)
+        ms.Position = 0
 
         ' Image.FromStream needs the stream kept open for the life of the image, so ms is left
         ' open here.

@@ -63,6 +63,19 @@ Public Class PipeEditTests
         Assert.That(Copy.BuildData().Split(","c).Length, [Is].EqualTo(Record.Split(","c).Length))
     End Sub
 
+    ' Issue 72 (Pipe_Cls.18.vb): a pipe's notes ending in a space read back as written, and the
+    ' field after them keeps its place.
+    <Test>
+    Public Sub PipeNotesEndingInSpaceReadBack()
+        BuildOnePipeModel()
+        PipeObj(1).Notes = "Near the pump "
+        Dim Record As String = PipeObj(1).BuildData()
+        Dim Copy As New Pipe_Cls
+        Assert.That(RunWithDialogs(Sub() Copy.ParseData(Record, appNumbers.appNumberCurrent, 0)).Messages, [Is].Empty)
+        Assert.That(Copy.Notes, [Is].EqualTo("Near the pump"))
+        Assert.That(Copy.DesignFactorHeatTransfer, [Is].EqualTo(PipeObj(1).DesignFactorHeatTransfer))
+    End Sub
+
     ' Issue 25 (2): Edit > Global Pipe Edit applies a length set in the template pipe's window to
     ' the pipes chosen, and leaves the others.
     <Test>
@@ -185,6 +198,45 @@ Public Class PipeEditTests
             CurrentGraphSets.Remove(Saved)
         End Try
         Assert.That(Saved.List1, [Is].EqualTo({"AB000002_1", "AB000007"}))
+    End Sub
+
+    ' Issue 72 (PipeFittingLoss.vb): a special dynamic-K entry (ID 801) adds nothing to the pipe's
+    ' K, so a static K of 2.5 beside it stays 2.5.
+    <Test>
+    Public Sub SpecialDynamicKEntryLeavesPipeKUnchanged()
+        BuildOnePipeModel()
+        With PipeObj(1).AddLossObj
+            .AddNewLoss(FittingLossItem.addlossCatEnum.addlossCatSpecial, 800, 1, 2.5F, -1, 0)
+            .AddNewLoss(FittingLossItem.addlossCatEnum.addlossCatSpecial, 801, 1, 0, 0, 0)
+        End With
+        Assert.That(PipeObj(1).AddLossK(False), [Is].EqualTo(2.5).Within(0.001))
+    End Sub
+
+    ' Issue 72 (Pipe_Form.3.vb): with the final length blank, showing the elevation graph in
+    ' length-along-pipe mode keeps the lengths and elevations entered in the grid.
+    <Test>
+    Public Sub ElevationGraphKeepsGridWhenFinalLengthBlank()
+        BuildOnePipeModel()
+        Dim Cells As String = Nothing
+        Dim Log = RunWithDialogs(Sub() FORMWorkspace.LIN_Pipe_DblClick(1, 0, 1),
+            Function(F)
+                If TypeOf F Is QuickGraph_Form Then F.Close() : Return True
+                Dim P = TryCast(F, Pipe_Form)
+                If P Is Nothing Then Return False
+                P.OPT_LengthAlongPipe.Checked = True
+                With P.GRD_PipeElev
+                    If .Rows < 3 Then .Rows = 3
+                    .TextMatrix(1, 1) = "10"
+                    .TextMatrix(1, 2) = "5"
+                    .TextMatrix(.Rows - 1, 1) = ""
+                    AnswerNested(Sub() GetType(Pipe_Form).GetMethod("BTN_ShowElevGraph_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(P, {P.BTN_ShowElevGraph, EventArgs.Empty}))
+                    Cells = .TextMatrix(1, 1) & "," & .TextMatrix(1, 2)
+                End With
+                P.BTN_Cancel.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Cells, [Is].EqualTo("10,5"))
     End Sub
 
 End Class
