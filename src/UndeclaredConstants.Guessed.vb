@@ -160,10 +160,10 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const Temperature_Quality_SpecificVolumeProperty As Integer = 5
 
     ' First used in Workspace_Mod.8.vb.
-    Friend Const flowknownDownstream As Integer = 0
-    Friend Const vtypeExit As Integer = 1
-    Friend Const septypeInternal As Integer = 2
-    Friend Const exittypeDischargeToAtm As Integer = 3
+    Friend Const flowknownDownstream As Integer = PositionType.Out ' JFlowKnown.Position 1, outflow: the junction downstream of its one pipe (AssignedFlow_Form.5.vb:50, .4.vb:35-42)
+    Friend Const vtypeExit As Integer = ReliefValveTypeConstants.Exit ' the relief valve at exit, type 2, takes one pipe (ReliefValve.10.vb:212, .5.vb:160-165)
+    Friend Const septypeInternal As Integer = 1 ' the separator window's internal option has tag 1, external 0 (Separator_Form.3.Designer.vb:436, 451)
+    Friend Const exittypeDischargeToAtm As Integer = GlobalDeclarations.exitTypeEnum.ExitType_Atm ' the valve window stores -1 for an exit valve (Valve_Form.13.vb:261, Valve.9.vb:669)
 
     ' First used in DatabaseObject.vb.
     Friend Const UseModifyOnFirstCopy As Integer = 0
