@@ -109,6 +109,21 @@ Public Class JunctionWindowTests
         Assert.That(J2.Defined, [Is].True)
     End Sub
 
+    ' An internal relief valve (type 1) between its two pipes opens its window: only one at an exit
+    ' (type 2) is refused a second pipe (type 1 was taken for the exit).
+    <Test>
+    Public Sub InternalReliefValveWithTwoPipesOpens()
+        ModelWithJunction(JunctionTypeEnum.RELIEF_VALVE, "90")
+        AutoConnectAll(False) ' the pipes joined to J2, as Run joins them
+        Assert.That(J2.NumberOfPipes, [Is].EqualTo(2))
+        J2.JReliefValve.ValveType = ReliefValveTypeConstants.Internal
+        Dim Log As DialogLog = Nothing
+        Dim Internal As Boolean = False
+        EnterJunctionWindow(Of ReliefValve_Form)(Sub(F) Internal = F.OPT_ValveType_Internal.Checked, Log)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(Internal, [Is].True, "the window opened on an internal valve")
+    End Sub
+
     ' Issue 48 (4): a new control valve is named for its type.
     <Test>
     Public Sub NewControlValveIsNamedControlValve()
