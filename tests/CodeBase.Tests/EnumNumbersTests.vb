@@ -155,7 +155,7 @@ Public Class EnumNumbersTests
 
     ' A valve window shows the codes its junction holds, as the junction's own code writes and
     ' lists them, and writes them back on OK: a check valve's and a relief valve's Kv loss model
-    ' (7), a relief valve at an exit (2), a flow control valve (2).
+    ' (7), a relief valve at an inline exit (3, which takes two pipes), a flow control valve (2).
     <Test>
     Public Sub ValveWindowsShowAndKeepTheirJunctionsCodes()
         StartBehindLicenceCheck()
@@ -168,16 +168,16 @@ Public Class EnumNumbersTests
             Else
                 Valve.LossType = 7
                 Valve.LossValueUser = 20
-                If Kind = JunctionTypeEnum.RELIEF_VALVE Then Valve.ValveType = 2
+                If Kind = JunctionTypeEnum.RELIEF_VALVE Then Valve.ValveType = 3
             End If
-            Dim Checked As Boolean
+            Dim Checked As Boolean = False
             FORMWorkspace.WorkspaceJctIndex = Index
             Dim Log = RunWithDialogs(Sub() ShowJctSpecForm(0, Cancel),
                 Function(F)
                     If TypeOf F Is CheckValve_Form Then
                         Checked = CType(F, CheckValve_Form).OPT_Loss_KvConstant.Checked
                     ElseIf TypeOf F Is ReliefValve_Form Then
-                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked And CType(F, ReliefValve_Form).OPT_ValveType_Exit.Checked
+                        Checked = CType(F, ReliefValve_Form).OPT_Loss_KvConstant.Checked And CType(F, ReliefValve_Form).OPT_ValveType_InlineExit.Checked
                     ElseIf TypeOf F Is ControlValve_Form Then
                         Checked = CType(F, ControlValve_Form).OPT_ValveType_FCV.Checked
                     Else
