@@ -274,16 +274,16 @@ Friend Class PipeMaterial
     ' number of friction data sets
     Public ReadOnly Property NumFrictionDataSets(Optional ByVal BuildDBIndex As Integer = -1, Optional ByVal Origin As Integer = -1) As Integer
         Get
-            ' A negative BuildDBIndex returns the total and ignores Origin. Otherwise sets are
-            ' counted by database, and an Origin of -1 matches any origin.
-            If BuildDBIndex < 0 Then
+            ' A negative BuildDBIndex counts every database, so with Origin -1 too this is the
+            ' total. An Origin of -1 matches any origin.
+            If BuildDBIndex < 0 And Origin = -1 Then
                 NumFrictionDataSets = mvarNumFrictionDataSets
 
             Else
                 Dim NumDataSets, FrictionDataSetIndex As Integer
                 NumDataSets = 0
                 For FrictionDataSetIndex = 1 To mvarNumFrictionDataSets
-                    If mvarFrictionSourceDBIndex(FrictionDataSetIndex) = BuildDBIndex And (Origin = mvarFrictionDataStructureOrigin(FrictionDataSetIndex) Or Origin = -1) Then
+                    If (mvarFrictionSourceDBIndex(FrictionDataSetIndex) = BuildDBIndex Or BuildDBIndex < 0) And (Origin = mvarFrictionDataStructureOrigin(FrictionDataSetIndex) Or Origin = -1) Then
                         NumDataSets = NumDataSets + 1
                     End If
                 Next FrictionDataSetIndex
@@ -297,16 +297,16 @@ Friend Class PipeMaterial
     ' number of insulation data sets
     Public ReadOnly Property NumInsulationDataSets(Optional ByVal BuildDBIndex As Integer = -1, Optional ByVal Origin As Integer = -1) As Integer
         Get
-            ' A negative BuildDBIndex returns the total and ignores Origin. Otherwise sets are
-            ' counted by database, and an Origin of -1 matches any origin.
-            If BuildDBIndex < 0 Then
+            ' A negative BuildDBIndex counts every database, so with Origin -1 too this is the
+            ' total. An Origin of -1 matches any origin.
+            If BuildDBIndex < 0 And Origin = -1 Then
                 NumInsulationDataSets = mvarNumInsulationDateSets
 
             Else
                 Dim NumDataSets, InsulationDataSetIndex As Integer
                 NumDataSets = 0
                 For InsulationDataSetIndex = 1 To mvarNumInsulationDateSets
-                    If mvarInsulationSourceDBIndex(InsulationDataSetIndex) = BuildDBIndex And (Origin = mvarInsulationDataStructureOrigin(InsulationDataSetIndex) Or Origin = -1) Then
+                    If (mvarInsulationSourceDBIndex(InsulationDataSetIndex) = BuildDBIndex Or BuildDBIndex < 0) And (Origin = mvarInsulationDataStructureOrigin(InsulationDataSetIndex) Or Origin = -1) Then
                         NumDataSets = NumDataSets + 1
                     End If
                 Next InsulationDataSetIndex
@@ -1208,12 +1208,8 @@ Friend Class PipeMaterial
 
         ' don't write some pipe materials, if the data is from the database
         ' avoid writing data from the database
-        For FricIndex = 1 To mvarNumFrictionDataSets
-            If (mvarFrictionSourceDBIndex(FricIndex) = BuildDBIndex Or BuildDBIndex = -1) And (mvarFrictionDataStructureOrigin(FricIndex) = OriginMST Or OriginMST = -1) Then NumFric = NumFric + 1
-        Next FricIndex
-        For InsulIndex = 1 To mvarNumInsulationDateSets
-            If (mvarInsulationSourceDBIndex(InsulIndex) = BuildDBIndex Or BuildDBIndex = -1) And (mvarInsulationDataStructureOrigin(InsulIndex) = OriginMST Or OriginMST = -1) Then NumInsul = NumInsul + 1
-        Next InsulIndex
+        NumFric = NumFrictionDataSets(BuildDBIndex, OriginMST)
+        NumInsul = NumInsulationDataSets(BuildDBIndex, OriginMST)
         ' Nothing is written unless this database and origin filter matches a friction or
         ' insulation set, or a default was set by the user. An empty result also drops the
         ' physical properties and raw data for this material.

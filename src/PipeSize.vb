@@ -720,20 +720,6 @@ Class PipeSize
     End Function
 
     ''' <summary>
-    ''' Counts the sets that the BuildData write loops select, using the same filter.
-    ''' </summary>
-    Private Function CountBuildDataSets(ByVal SourceDBIndexes() As Integer, ByVal Origins() As Integer, ByVal NumSets As Integer, _
-                                        ByVal BuildDBIndex As Integer, ByVal OriginMST As Integer) As Integer
-        Dim Index As Integer
-        Dim ReturnValue As Integer = 0
-        For Index = 1 To NumSets
-            If (SourceDBIndexes(Index) = BuildDBIndex Or BuildDBIndex = -1) And _
-               (Origins(Index) = OriginMST Or OriginMST = -1) Then ReturnValue = ReturnValue + 1
-        Next Index
-        Return ReturnValue
-    End Function
-
-    ''' <summary>
     ''' Builds one library line for this size. BuildDBIndex -1 takes sets from every database and
     ''' OriginMST -1 takes every origin. The default names are written without filtering.
     ''' </summary>
@@ -747,8 +733,8 @@ Class PipeSize
 
         If EXE_Mode Then On Error Resume Next   ' Turn on local error handling.
 
-        LocalNumFrictionDataSets = CountBuildDataSets(mvarFrictionSourceDBIndex, mvarFrictionDataStructureOrigin, mvarNumFrictionDataSets, BuildDBIndex, OriginMST)
-        LocalNumInsulationDataSets = CountBuildDataSets(mvarInsulationSourceDBIndex, mvarInsulationDataStructureOrigin, mvarNumInsulationDateSets, BuildDBIndex, OriginMST)
+        LocalNumFrictionDataSets = NumFrictionDataSets(BuildDBIndex, OriginMST)
+        LocalNumInsulationDataSets = NumInsulationDataSets(BuildDBIndex, OriginMST)
         ' AddNewType uses an empty result to skip a database. A default set by the user forces a
         ' line even with no sets, so that default is still written.
         If LocalNumFrictionDataSets = 0 And LocalNumInsulationDataSets = 0 And _
@@ -1072,19 +1058,19 @@ Class PipeSize
     End Sub
 
     ''' <summary>
-    ''' With BuildDBIndex below 0 the total is returned and Origin is ignored.
+    ''' With BuildDBIndex below 0 every database counts, so with Origin -1 too this is the total.
     ''' </summary>
     Public ReadOnly Property NumInsulationDataSets(Optional ByVal BuildDBIndex As Integer = -1, Optional ByVal Origin As Integer = -1) As Integer
         Get
             Dim Index As Integer
             Dim ReturnValue As Integer
 
-            If BuildDBIndex < 0 Then
+            If BuildDBIndex < 0 And Origin = -1 Then
                 NumInsulationDataSets = mvarNumInsulationDateSets
             Else
                 ReturnValue = 0
                 For Index = 1 To mvarNumInsulationDateSets
-                    If mvarInsulationSourceDBIndex(Index) = BuildDBIndex And (Origin = mvarInsulationDataStructureOrigin(Index) Or Origin = -1) Then
+                    If (mvarInsulationSourceDBIndex(Index) = BuildDBIndex Or BuildDBIndex < 0) And (Origin = mvarInsulationDataStructureOrigin(Index) Or Origin = -1) Then
                         ReturnValue = ReturnValue + 1
                     End If
                 Next Index
@@ -1118,19 +1104,19 @@ Class PipeSize
     End Property
 
     ''' <summary>
-    ''' With BuildDBIndex below 0 the total is returned and Origin is ignored.
+    ''' With BuildDBIndex below 0 every database counts, so with Origin -1 too this is the total.
     ''' </summary>
     Public ReadOnly Property NumFrictionDataSets(Optional ByVal BuildDBIndex As Integer = -1, Optional ByVal Origin As Integer = -1) As Integer
         Get
             Dim LocalNumFrictionDataSets As Integer
             Dim Index As Integer
 
-            If BuildDBIndex < 0 Then
+            If BuildDBIndex < 0 And Origin = -1 Then
                 LocalNumFrictionDataSets = mvarNumFrictionDataSets
             Else
                 LocalNumFrictionDataSets = 0
                 For Index = 1 To mvarNumFrictionDataSets
-                    If mvarFrictionSourceDBIndex(Index) = BuildDBIndex And (Origin = mvarFrictionDataStructureOrigin(Index) Or Origin = -1) Then
+                    If (mvarFrictionSourceDBIndex(Index) = BuildDBIndex Or BuildDBIndex < 0) And (Origin = mvarFrictionDataStructureOrigin(Index) Or Origin = -1) Then
                         LocalNumFrictionDataSets = LocalNumFrictionDataSets + 1
                     End If
                 Next Index

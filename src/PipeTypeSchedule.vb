@@ -181,14 +181,8 @@ Friend Class PipeTypeSchedule
         End If
         'format potential data for model file
 
-        Dim n As Integer = 0
-        For i = 1 To mvarNumFrictionDataSets
-            If (mvarFrictionSourceDBIndex(i) = BuildDBIndex Or BuildDBIndex = -1) And (mvarFrictionDataStructureOrigin(i) = OriginMST Or OriginMST = -1) Then n = n + 1
-        Next i
-        Dim m As Integer = 0
-        For i = 1 To mvarNumInsulationDateSets
-            If (mvarInsulationSourceDBIndex(i) = BuildDBIndex Or BuildDBIndex = -1) And (mvarInsulationDataStructureOrigin(i) = OriginMST Or OriginMST = -1) Then m = m + 1
-        Next i
+        Dim n As Integer = NumFrictionDataSets(BuildDBIndex, OriginMST)
+        Dim m As Integer = NumInsulationDataSets(BuildDBIndex, OriginMST)
 
         ' Nothing is written when this database and origin hold no data sets, no default was
         ' picked by the user, and either the inner diameter is unset or the schedule did not come
@@ -340,20 +334,20 @@ Friend Class PipeTypeSchedule
     End Property
 
     ''' <summary>
-    ''' A negative BuildDBIndex ignores Origin and returns the total. Otherwise it counts sets from
-    ''' that database, with Origin -1 matching any origin.
+    ''' A negative BuildDBIndex counts every database, so with Origin -1 too it returns the total.
+    ''' Origin -1 matches any origin.
     ''' </summary>
     Public ReadOnly Property NumInsulationDataSets(Optional ByVal BuildDBIndex As Integer = -1, Optional ByVal Origin As Integer = -1) As Integer
         Get
             Dim Count As Integer
             Dim i As Integer
 
-            If BuildDBIndex < 0 Then
+            If BuildDBIndex < 0 And Origin = -1 Then
                 NumInsulationDataSets = mvarNumInsulationDateSets
             Else
                 Count = 0
                 For i = 1 To mvarNumInsulationDateSets
-                    If mvarInsulationSourceDBIndex(i) = BuildDBIndex And (Origin = mvarInsulationDataStructureOrigin(i) Or Origin = -1) Then
+                    If (mvarInsulationSourceDBIndex(i) = BuildDBIndex Or BuildDBIndex < 0) And (Origin = mvarInsulationDataStructureOrigin(i) Or Origin = -1) Then
                         Count = Count + 1
                     End If
                 Next i
@@ -405,20 +399,20 @@ Friend Class PipeTypeSchedule
     End Property
 
     ''' <summary>
-    ''' A negative CheckDBIndex ignores Origin and returns the total. Otherwise it counts sets from
-    ''' that database, with Origin -1 matching any origin.
+    ''' A negative CheckDBIndex counts every database, so with Origin -1 too it returns the total.
+    ''' Origin -1 matches any origin.
     ''' </summary>
     Public ReadOnly Property NumFrictionDataSets(Optional ByVal CheckDBIndex As Integer = -1, Optional ByVal Origin As Integer = -1) As Integer
         Get
             Dim Count As Integer
             Dim i As Integer
 
-            If CheckDBIndex < 0 Then
+            If CheckDBIndex < 0 And Origin = -1 Then
                 NumFrictionDataSets = mvarNumFrictionDataSets
             Else
                 Count = 0
                 For i = 1 To mvarNumFrictionDataSets
-                    If mvarFrictionSourceDBIndex(i) = CheckDBIndex And (Origin = mvarFrictionDataStructureOrigin(i) Or Origin = -1) Then
+                    If (mvarFrictionSourceDBIndex(i) = CheckDBIndex Or CheckDBIndex < 0) And (Origin = mvarFrictionDataStructureOrigin(i) Or Origin = -1) Then
                         Count = Count + 1
                     End If
                 Next i
