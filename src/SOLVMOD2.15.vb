@@ -526,13 +526,7 @@ Partial Module SOLVMOD2
                                 If Iteration > 1000 Then
                                     System.Diagnostics.Debug.Assert(False)
                                     SolverError = SolverErrorEnum.MIXTURE_ENTHALPY_CONVERGENCE_ERROR
-                                    For iPipe = 1 To MaxPipeIndex
-                                        PipeObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
-                                    Next
-                                    For iPipe = 1 To MaxJctIndex
-                                        JctObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
-                                    Next
-                                    Exit Sub
+                                    GoTo RestoreAllConcentrations
                                 End If
 
                                 ' The converged temperature feeds both branches below.
@@ -763,13 +757,7 @@ Partial Module SOLVMOD2
                                 If Iteration > 1000 Then
                                     System.Diagnostics.Debug.Assert(False)
                                     SolverError = SolverErrorEnum.MIXTURE_ENTHALPY_CONVERGENCE_ERROR
-                                    For iPipe = 1 To MaxPipeIndex
-                                        PipeObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
-                                    Next
-                                    For iPipe = 1 To MaxJctIndex
-                                        JctObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
-                                    Next
-                                    Exit Sub
+                                    GoTo RestoreAllConcentrations
                                 End If
 
                                 .OutputEnthalpyStag = Enthalpy_Jct
@@ -841,7 +829,8 @@ Partial Module SOLVMOD2
         Next jb
 
         ' Final restore, so that no pipe or junction stays at a pure-component concentration after
-        ' this routine.
+        ' this routine. The convergence-error exits above come here too.
+RestoreAllConcentrations:
         For iPipe = 1 To MaxPipeIndex
             PipeObj(iPipe).SaveRestoreConcentrations(saverestoreEnum.dataRestore)
         Next
