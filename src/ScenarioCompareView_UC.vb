@@ -1224,6 +1224,7 @@ Public Class ScenarioCompareView_UC
         GrdViewForm.ShowMultiTable(TableList, TableNames, ComparisonList, AncestorTableIndex, ParamDescrip, TabType)
 
         GrdViewForm.ShowDialog()
+        GrdViewForm.Dispose()
     End Sub
 
     ''' <summary>
