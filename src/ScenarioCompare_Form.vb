@@ -77,7 +77,7 @@ Public Class ScenarioCompare_Form
         LoadFlag = False
 
         Text = "Scenario Comparison - Comparison Grid"
-        Icon = Icon.FromHandle(My.Resources.aft_16x16_Compare.GetHicon)
+        Icon = IconFromBitmap(My.Resources.aft_16x16_Compare)
         ShowIcon = True
         ControlBox = True
 
@@ -140,7 +140,7 @@ Public Class ScenarioCompare_Form
         ViewIsShowing = False
 
         Text = "Scenario Comparison - Selection"
-        Icon = Icon.FromHandle(My.Resources.aft_16x16_CompareEdit.GetHicon)
+        Icon = IconFromBitmap(My.Resources.aft_16x16_CompareEdit)
         ShowIcon = True
         ControlBox = True
         MaximizeBox = False
@@ -191,7 +191,7 @@ Public Class ScenarioCompare_Form
         TOG_ShowColors.IsOn = ComponentData.GeneralPref.ScenCompareColorDifferences
 
         Text = "Scenario Comparison - Selection"
-        Icon = Icon.FromHandle(My.Resources.aft_16x16_CompareEdit.GetHicon)
+        Icon = IconFromBitmap(My.Resources.aft_16x16_CompareEdit)
         ShowIcon = True
         ControlBox = True
 
