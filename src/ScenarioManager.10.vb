@@ -269,6 +269,12 @@ Partial Friend Class ScenarioManager
                 Exit Sub
             End If
 
+            ' The base scenario itself failed to load, so there is nothing further to fall back to.
+            If GetScenarioIndex(ScenarioPathName) = 1 Then
+                FORMMDI.StartThreadedSaveTimers()
+                Exit Sub
+            End If
+
             NewMsg = "There has been an error loading a scenario. The Base Scenario will now be loaded."
             ShowMessage(NewMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
