@@ -1,6 +1,9 @@
 Imports System.Text
 Partial Friend Class ScenarioManager
 
+    'Index of the topmost new scenario while CloneScenario copies children; 0 at all other times.
+    Private mvarCloneRootIndex As Int32
+
     'KEY: ParentScenarioPathName VALUE: List of ScenarioPathNames where the Parent is first in the list (the Parent is a descendant of itself)
 
 
@@ -102,12 +105,14 @@ Partial Friend Class ScenarioManager
         SetRawDataRefForScenarios(NewScenarioIndex)
 
         If IncludeChildren Then
+            Dim IsCloneRoot As Boolean = (mvarCloneRootIndex = 0)
+            If IsCloneRoot Then mvarCloneRootIndex = NewScenarioIndex
             Dim ChildIndexList As New List(Of Integer)
             ' Children are cloned in ascending TreeNodeIndex order. Two children with the same
             ' TreeNodeIndex would make Add throw.
             Dim ChildrenTreeNodeDict As New SortedDictionary(Of Integer, Integer)  'Key = TreeNodeIndex of child, Value = Index for this child in mvarScenario()
             For i = 1 To mvarNumScenarios
-                If mvarScenario(i).Parent = mvarScenario(ChildScenarioIndex).FullPath Then ChildIndexList.Add(i)
+                If mvarScenario(i).Parent = mvarScenario(ChildScenarioIndex).FullPath And i <> mvarCloneRootIndex Then ChildIndexList.Add(i)
             Next i
             For i = 0 To (ChildIndexList.Count - 1)
                 ChildrenTreeNodeDict.Add(mvarScenario(ChildIndexList.Item(i)).TreeNodeIndex, ChildIndexList.Item(i))
@@ -119,6 +124,7 @@ Partial Friend Class ScenarioManager
                 ' clone. The value returned here is an index, not an error code.
                 ErrCode = CloneScenario(ScenToCloneFrom, VeryNewScenarioName, IncludeChildren:=IncludeChildren)
             Next
+            If IsCloneRoot Then mvarCloneRootIndex = 0
         End If
 
         Return NewScenarioIndex
@@ -367,7 +373,7 @@ Partial Friend Class ScenarioManager
         ' path equals the old path, and the new child would otherwise be re-parented onto itself.
         ChangePathsOnRename(ChildScenarioOldPath, ChildScenarioName, CalledFromScenarioManagerForm:=True, ChildScenarioIndex)
         For Each ScenPath As String In mvarScenarioHierarchyDictionary.Item(ChildScenarioNewPath)
-            If ScenPath <> ChildScenarioName Then AddDescendantsToHeirarchyDictionary(ChildScenarioName, ScenPath)
+            If ScenPath <> ChildScenarioName And ScenPath <> ChildScenarioNewPath Then AddDescendantsToHeirarchyDictionary(ChildScenarioName, ScenPath)
         Next
 
         If SelectedScenarioIndex = 1 And mvarScenario(ChildScenarioIndex).Name = "Base Scenario" Then
