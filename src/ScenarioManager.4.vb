@@ -162,8 +162,8 @@ Partial Friend Class ScenarioManager
                         ' from 6 characters before the end to the nearest "_" and stops at index
                         ' 1, so index 0 is never examined. The tail that RightX returns is then
                         ' joined to the current model's file name.
-                        Dim pos As Integer = ScenarioMgr.Scenario(k).KBaseOutputFileName.Length - 6
-                        Do Until pos = 1 Or ScenarioMgr.Scenario(k).KBaseOutputFileName.Substring(pos, 1) = "_"
+                        Dim pos As Integer = Math.Max(1, ScenarioMgr.Scenario(k).KBaseOutputFileName.Length - 6)
+                        Do Until pos <= 1 OrElse ScenarioMgr.Scenario(k).KBaseOutputFileName.Substring(pos, 1) = "_"
                             pos -= 1
                         Loop
                         VRCText = RightX(ScenarioMgr.Scenario(k).KBaseOutputFileName, pos)
@@ -310,6 +310,7 @@ Partial Friend Class ScenarioManager
             If ScenErr > 0 Then GoTo EndWithError
             FORMMDI.displayStatus("Reading Scenario #" & ToSTR(k) & " of " & ToSTR(NumScenarios) & " -- Junction Data")
             ScenErr = ScenarioMgr.Scenario(k).ReadScenarioJctData(FileNum, OrigFileAppNum, OrigFileVer)
+            If ScenErr <> 0 Then ScenError = "" : GoTo EndWithError
         Next
 
         'Read Pipes for all Scenarios
@@ -325,6 +326,7 @@ Partial Friend Class ScenarioManager
             If ScenErr > 0 Then GoTo EndWithError
             FORMMDI.displayStatus("Reading Scenario #" & ToSTR(k) & " of " & ToSTR(NumScenarios) & " -- Pipe Data")
             ScenErr = ScenarioMgr.Scenario(k).ReadScenarioPipeData(FileNum, OrigFileAppNum, OrigFileVer)
+            If ScenErr <> 0 Then ScenError = "" : GoTo EndWithError
         Next
 
         'All scenario data should be read in now
