@@ -579,6 +579,10 @@ ScenarioReadFailure:
 
 ERRHandler:
     ' The error is cleared so it does not remain set after returning the open-file error code.
+    If FormCancelGlobal IsNot Nothing AndAlso Not FormCancelGlobal.IsDisposed Then
+      FormCancelGlobal.Close()
+      FormCancelGlobal.Dispose()
+    End If
     ShowMessage("Error in ReadAllScenarios." & vbNewLine & vbNewLine & Err.Description) : Err.Clear()
     ReadAllScenarios = appErrorCodes.appErrOpeningProjectFile
     Exit Function
