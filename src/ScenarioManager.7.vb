@@ -95,7 +95,7 @@ Partial Friend Class ScenarioManager
         WorkspaceChangeFlag = True
 
         If Not String.IsNullOrEmpty(ErrString) Then
-            Return ErrString
+            GoTo ErrLabel
         End If
 
         CheckOutputUnits()
@@ -311,6 +311,7 @@ ErrLabel:
             SelectedObjs.SuppressWorkspaceUndo = False 'return abck to normal processing
         End If
 
+        SettingScenario = False
         SetScenario = ErrString
     End Function
 
