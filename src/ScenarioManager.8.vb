@@ -582,7 +582,7 @@ Partial Friend Class ScenarioManager
                                 ParentNumConfig = 1
                                 NewJunction = ""
                             End If
-                        ElseIf OldNumDesc = 6 And OldJunctype = 26 And ScenarioNumPers = 2 Then
+                        ElseIf OldNumDesc = 6 And OldJunctype = 26 And ParentNumPers = 2 Then
                             GetStringData(ParentString, ParentOffset, SepChar, NewJunction, ParentNumConfig, True)
                         ElseIf OldJunctype <> 17 And ParentNumPers >= 3 Or ParentNumPers >= 4 Then
                             GetStringData(ParentString, ParentOffset, SepChar, NewJunction, ParentNumConfig, True)
