@@ -45,6 +45,7 @@ Partial Friend Class ScenarioManager
                     RenameScenarioDictionaryName(i, .FullPath, ScenPath)
 
                     .FullPath = ScenPath
+                    If mvarCurrentPathName = ScenPath Then mvarCurrentNumber = i
                 End With
             End If
         Next i

@@ -292,6 +292,7 @@ Partial Friend Class ScenarioManager
             End If
             mvarCurrentPathName = Value
             'Set mvarCurrentNumber (Modified 5/23/02)
+            mvarCurrentNumber = 0
             For I As Integer = 1 To mvarNumScenarios
                 If mvarScenario(I).FullPath = mvarCurrentPathName Then
                     mvarCurrentNumber = I
