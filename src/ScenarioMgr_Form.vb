@@ -100,7 +100,7 @@ Friend Class ScenarioMgr_Form
             .CharsNotAllowed = ScenarioMgr.ScenarioPathSeparator
             With .TXT_Name
                 .Text = NewName
-                .SelectionStart = 1
+                .SelectionStart = 0
                 .SelectionLength = NewName.Length
             End With
             Result = .ShowDialog()
@@ -193,7 +193,7 @@ Friend Class ScenarioMgr_Form
             End If
             ' The same workspace fallback as in DeleteScenario. Only the children are gone here,
             ' so it triggers when the workspace scenario was one of them.
-            If mvarWorkspaceScenarioPath = ScenPath Or ScenarioMgr.GetScenarioIndex(mvarWorkspaceScenarioPath) = 0 Then
+            If ScenarioMgr.GetScenarioIndex(mvarWorkspaceScenarioPath) = 0 Then
                 ScenarioMgr.LoadNewScenario(ScenarioMgr.Scenario(1).FullPath, False)
                 mvarWorkspaceScenarioPath = ScenarioMgr.Scenario(1).FullPath
                 mvarCurrentScenarioPath = mvarWorkspaceScenarioPath
@@ -447,7 +447,7 @@ Friend Class ScenarioMgr_Form
             If ScenarioIndex = 1 Then .DontAllowOnlyNumericNames = True
             With .TXT_Name
                 .Text = oldtext
-                .SelectionStart = 1
+                .SelectionStart = 0
                 .SelectionLength = oldtext.Length
             End With
             Result = .ShowDialog()
@@ -764,7 +764,7 @@ Friend Class ScenarioMgr_Form
             Dim ScenarioIndex = ScenarioMgr.GetScenarioIndex(ScenPath)
 
             Dim nodeColor As Color = Color.Blue
-            If e.State = TreeNodeStates.Selected Then nodeColor = SystemColors.ControlText
+            If (e.State And TreeNodeStates.Selected) = TreeNodeStates.Selected Then nodeColor = SystemColors.ControlText
 
             ' Nodes whose scenario has an output file are drawn blue, or in ControlText when
             ' selected. Nodes without an output file are always drawn in ControlText. A colour is
@@ -802,6 +802,7 @@ Friend Class ScenarioMgr_Form
         Dim nodeAtLocation As TreeNode = TVW_Scenarios.GetNodeAt(e.Location)
         ' Selects the node under the pointer before the menu opens, so the menu actions work on
         ' the clicked node. On empty space GetNodeAt returns Nothing.
+        If nodeAtLocation Is Nothing Then Exit Sub
         TVW_Scenarios.SelectedNode = nodeAtLocation
 
         If e.Button = MouseButtons.Right And Not ViewerVersion Then
@@ -835,12 +836,12 @@ Friend Class ScenarioMgr_Form
                 If .FullPath = .Parent.FirstNode.FullPath Then
                     BTN_MoveScenario_Up.Enabled = False
                 Else
-                    BTN_MoveScenario_Up.Enabled = True
+                    BTN_MoveScenario_Up.Enabled = Not ViewerVersion
                 End If
                 If .FullPath = .Parent.LastNode.FullPath Then
                     BTN_MoveScenario_Down.Enabled = False
                 Else
-                    BTN_MoveScenario_Down.Enabled = True
+                    BTN_MoveScenario_Down.Enabled = Not ViewerVersion
                 End If
             Else
                 BTN_MoveScenario_Up.Enabled = False
