@@ -161,7 +161,7 @@ Friend Class ScenarioMgr_UC
             .CharsNotAllowed = ScenarioMgr.ScenarioPathSeparator
             With .TXT_Name
                 .Text = lscenarioname
-                .SelectionStart = 1
+                .SelectionStart = 0
                 .SelectionLength = Len(lscenarioname)
             End With
             Dim resp As DialogResult = .ShowDialog
@@ -568,7 +568,7 @@ Friend Class ScenarioMgr_UC
             If lscenariomainindex = 1 Then .DontAllowOnlyNumericNames = True
             With .TXT_Name
                 .Text = lscenarioname
-                .SelectionStart = 1
+                .SelectionStart = 0
                 .SelectionLength = Len(lscenarioname)
             End With
             resp = .ShowDialog()
@@ -1342,7 +1342,7 @@ Friend Class ScenarioMgr_UC
             Dim lScenarioIndex As Object = ScenarioMgr.GetScenarioIndex(e.Node.FullPath)
             Dim focusColor As Color = Color.Blue
 
-            If e.State = TreeNodeStates.Selected Then
+            If (e.State And TreeNodeStates.Selected) <> 0 Then
                 focusColor = SystemColors.ControlText
             End If
 
@@ -1393,7 +1393,7 @@ Friend Class ScenarioMgr_UC
         ' scenario. Clicking empty space leaves no node selected.
         TVW_Scenarios.SelectedNode = t
         ' The context menu is not shown in ViewerVersion.
-        If e.Button = Windows.Forms.MouseButtons.Right And Not (ViewerVersion) Then
+        If e.Button = Windows.Forms.MouseButtons.Right And Not (ViewerVersion) And t IsNot Nothing Then
             mCreateChild.Visible = True
             ContextMenuStrip1.Visible = True
             ContextMenuStrip1si.ShowPopup(Cursor.Position)
@@ -1555,6 +1555,8 @@ Friend Class ScenarioMgr_UC
 
             Else
                 tsb_CreateChild.Enabled = True
+                tsb_CreateChildNoOutput.Enabled = True
+                mRename.Enabled = True
                 mInsertScenarioAboveSelected.Enabled = True
                 mScenarioName.Enabled = True
             End If
@@ -1580,6 +1582,8 @@ Friend Class ScenarioMgr_UC
             ShowMessage(temptxt, 0, MessageBoxIcon.Information, Me)
             Exit Sub
         End If
+
+        If LocalTree.SelectedNode Is Nothing Then Exit Sub
 
         ' Save timers stay stopped until the load below finishes, so no auto-save starts during
         ' it.
