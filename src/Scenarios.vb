@@ -102,9 +102,10 @@ Partial Friend Class Scenario
                 '  in the data lines before the opt level info line).
                 NumOLines = 0
                 FirstEntry = ""
-                For Each OptKey As String In mvarOptCtrlData.Keys
+                For Each OptKey As String In New List(Of String)(mvarOptCtrlData.Keys)
                     ThisLineIsObjCat = False
                     ObjCat_Found = False
+                    FirstEntry = ""
                     ' The four objective keys are stored under the cost names CostLevel,
                     ' CostDataType, NumberOfCostTypes and CostTypes.
                     Select Case ToUpperAFT(OptKey)
@@ -133,11 +134,11 @@ Partial Friend Class Scenario
                             ObjCat_Found = False
                             FirstEntry = OptKey
                             NumOLines = NumOLines + 1
-                            Heading = mvarOptCtrlData.Item(Index)
+                            Heading = OptKey
                     End Select
                     If FirstEntry <> "" Then
                         'Write this one to the cost setting data list
-                        mvarCostSettingsData.Add(Heading, mvarOptCtrlData.Item(Index))
+                        mvarCostSettingsData.Add(Heading, mvarOptCtrlData.Item(OptKey))
                     End If
 
                     If NumOLines > 0 And (FirstEntry = "" Or ObjCat_Found) Then
@@ -210,7 +211,7 @@ Partial Friend Class Scenario
                     .ObjectiveCostType(i) = mvarParentOptCtrl.ObjectiveCostType(i)
                 Next i
                 .InfoOnlyCostTypes.Clear()
-                For i = 0 To .InfoOnlyCostTypes.Count - 1
+                For i = 0 To mvarParentOptCtrl.InfoOnlyCostTypes.Count - 1
                     .InfoOnlyCostTypes.Add(mvarParentOptCtrl.InfoOnlyCostTypes(i))
                 Next
                 .MaterialOptLevel = mvarParentOptCtrl.MaterialOptLevel
