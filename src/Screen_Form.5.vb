@@ -40,8 +40,8 @@ Partial Friend Class Screen_Form
                             'if something has been entered into the flow area textbox
                             'set the user base area textbox equal  to the flow area textbox
                             TXT_UserBaseArea.Text = TXT_FlowArea.Text
-                            'and set the base area type combo to the flow area units
-                            .SelectedIndex = CMB_FlowAreaUnits.SelectedIndex
+                            'and set the user base area units combo to the flow area units
+                            CMB_UserBaseAreaUnits.SelectedIndex = CMB_FlowAreaUnits.SelectedIndex
                         End If
 
                         With TXT_UserBaseArea
