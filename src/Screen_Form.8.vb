@@ -98,6 +98,7 @@ Leave_Error:
                 msg = "Standard losses cannot be modified. To enter a custom loss coefficient select the Custom type screen."
                 ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing, 0)
                 KeyCode = 0
+                eventArgs.SuppressKeyPress = True
             End If
         Catch ex As Exception
             ShowMessage(ex, Me, "")
