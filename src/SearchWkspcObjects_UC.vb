@@ -40,7 +40,7 @@ Friend Class SearchWkspcObjects_UC
                     ' followed by seven spaces and then the name.
                     dRow1.Item(4) = "P" & Supply.Number.ToString.PadRight(8) & " " & Supply.Name 'ListName
                     ' Stored uppercase so FilterList can compare without case.
-                    dRow1.Item(5) = Supply.Notes.ToString.ToUpper 'Notes Text to Upper
+                    dRow1.Item(5) = (Supply.Notes & "").ToUpper 'Notes Text to Upper, Nothing as empty
                     ' Read back by GetTooltip: "0 " marks a pipe, followed by the number padded to
                     ' 8 digits, for example "0 00000012".
                     dRow1.Item(6) = "0 " & Format(Supply.Number, "00000000")  'Icon text
@@ -60,12 +60,13 @@ Friend Class SearchWkspcObjects_UC
                     dRow1.Item(2) = "J" & Junction.Number.ToString
                     dRow1.Item(3) = Junction.Name
                     dRow1.Item(4) = "J" & Junction.Number.ToString.PadRight(8) & " " & Junction.Name 'ListName
-                    dRow1.Item(5) = Junction.Notes.ToString.ToUpper  'Notes
+                    dRow1.Item(5) = (Junction.Notes & "").ToUpper  'Notes, Nothing as empty
                     dRow1.Item(6) = "1 " & Format(Junction.Number, "00000000")  'Icon text
                     SearchTable.Rows.Add(dRow1)
                 End If
             Next Junction
         Catch ex As Exception
+            ShowMessage(ex, Me, "")
         End Try
 
     End Sub
@@ -250,13 +251,15 @@ Friend Class SearchWkspcObjects_UC
         For Each ctrl1 As Control In tab.Controls
             If TypeOf ctrl1 Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Then
                 Dim grid2 As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = ctrl1
-                ' Searches column 0 from row 0, not case-sensitive; a row index of -1 means no
-                ' match, and the "X" retry below follows the same rule.
-                Dim Idx As Integer = grid2.FindRow(findInt.ToString, 0, 0, False, False)
+                ' Searches column 0 from row 0 for the whole cell, not case-sensitive; a row index
+                ' of -1 means no match, and the "X" retry below follows the same rule.
+                Dim Idx As Integer = grid2.FindRow(findInt.ToString, 0, 0, False, True)
                 If Idx = -1 Then
                     'search for Tank or pump with Tower
-                    Idx = grid2.FindRow("X" & findInt.ToString, 0, 0, False, False)
+                    Idx = grid2.FindRow("X" & findInt.ToString, 0, 0, False, True)
                 End If
+                ' Ancestor scenario rows read "12 - Base", so they match on the number and dash.
+                If Idx = -1 Then Idx = grid2.FindRow(findInt.ToString & " - ", 0, 0, False, False)
                 If Idx > -1 Then
                     ' Putting the found row at the top scrolls it into view before it is selected.
                     grid2.TopRow = Idx
