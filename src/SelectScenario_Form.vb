@@ -399,7 +399,7 @@ Friend Class SelectScenario_Form
     ''' </summary>
     Private Sub SelectScenarioForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         If ScenarioCompareMode Then
-            GRD_SelectScenarios.Height = Padding.Top
+            GRD_SelectScenarios.Height = ClientSize.Height - Padding.Vertical
         Else
             GRD_SelectScenarios.Height = Panel1.Top - Padding.Top
         End If
