@@ -846,6 +846,7 @@ Friend Class SelectSpecial_Form
 
             .BindStart()
             .RENVEVIAListAdd("Selected On Workspace", CInt(selectiontypeEnum.selectiontypeWorkspace))
+            .RENVEVIAListAdd("Open In Model", CInt(selectiontypeEnum.selectiontypeModelOpen))
             .RENVEVIAListAdd("Closed In Model", CInt(selectiontypeEnum.selectiontypeModelClosed))
             .RENVEVIAListAdd("Special Conditions Set", CInt(selectiontypeEnum.selectiontypeSpecialCond))
             .RENVEVIAListAdd("On Layer", CInt(selectiontypeEnum.selectiontypeOnLayer))
