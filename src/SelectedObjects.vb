@@ -70,8 +70,8 @@ Friend Class SelectedObjects
 
     End Sub
     ''' <summary>
-    ''' Records of adjacent unselected pipes are not cleared here; only ClearAllSelections drops
-    ''' them.
+    ''' Records of adjacent unselected pipes are not cleared here; ClearSelectedJcts and
+    ''' ClearAllSelections drop them.
     ''' </summary>
     Friend Sub ClearSelectedPipes()
 
@@ -177,6 +177,7 @@ Friend Class SelectedObjects
 
         SelectedJctIndices.Clear()
         ObjectMovements.ClearJctMovementRecords()
+        ObjectMovements.ClearUnselectedPipeMovementRecords()
 
     End Sub
     Friend ReadOnly Property GetSelectedJcts() As List(Of Integer)
@@ -308,8 +309,8 @@ Friend Class SelectedObjects
 #End Region
 
     ''' <summary>
-    ''' This also drops the adjacent unselected pipe records, which ClearSelectedPipes and
-    ''' ClearSelectedJcts leave in place.
+    ''' This also drops the adjacent unselected pipe records, which ClearSelectedPipes leaves in
+    ''' place.
     ''' </summary>
     Friend Sub ClearAllSelections()
 
