@@ -34,7 +34,7 @@ Partial Class SizingCandidateSets_UC
         Me.mCandSetList = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.mAddSelToCandSet = New System.Windows.Forms.ToolStripMenuItem()
-        Me.PipesInGroupToolTip = New System.Windows.Forms.ToolTip()
+        Me.PipesInGroupToolTip = New System.Windows.Forms.ToolTip(Me.components)
         Me.TIM_ShowLock = New System.Windows.Forms.Timer(Me.components)
         Me.mEditSetApp = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.PNL_AssignSets = New CodeBase.AFTPanelXpand()
