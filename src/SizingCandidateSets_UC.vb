@@ -150,6 +150,7 @@ Friend Class SizingCandidateSets_UC
         ' below.
         PipeSizeRange(Index) = PipeSizeRange(NumberOfProjectPipeSizeRanges)
         NumberOfProjectPipeSizeRanges -= 1
+        FORMSizingPanel.SetModelSaveFlag()
         If NumberOfProjectPipeSizeRanges > 0 Then
             ' The arrays are 1-based with element 0 unused, so removing the last set leaves
             ' PipeSizeRange as Nothing rather than a one-element array; BTN_NewSet_Click tests for
@@ -224,6 +225,12 @@ Friend Class SizingCandidateSets_UC
             If DialogResult = Windows.Forms.DialogResult.Cancel Or String.IsNullOrWhiteSpace(.TXT_Name.Text) Then Exit Sub
             OldName = PipeSizeRange(GRD_CandidateSets.RowData(localrow)).Name
             NewName = .TXT_Name.Text.Trim()
+            For i = 1 To NumberOfProjectPipeSizeRanges
+                If i <> CInt(GRD_CandidateSets.RowData(localrow)) AndAlso PipeSizeRange(i).Name = NewName Then
+                    ShowMessage("A Candidate Set with the name " & NewName & " already exists.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    Exit Sub
+                End If
+            Next i
             FORMSizingPanel.SetModelSaveFlag()
         End With
         Dim RenameIndex As Integer = GRD_CandidateSets.RowData(localrow)
@@ -1000,7 +1007,7 @@ Friend Class SizingCandidateSets_UC
             For iSet As Integer = 1 To NumberOfProjectPipeSizeRanges
                 ' Pipes link to sets by name, so a second set with the same name could not be told
                 ' apart.
-                If PipeSizeRange(iSet).Name = .TXT_Name.Text Then
+                If PipeSizeRange(iSet).Name = .TXT_Name.Text.Trim() Then
                     DefaultName = "A Candidate Set with the name " & .TXT_Name.Text & " already exists."
                     ShowMessage(DefaultName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
                     Exit Sub
@@ -1673,6 +1680,7 @@ Friend Class SizingCandidateSets_UC
                 End If
             Next
         End With
+        FORMSizingPanel.SetModelSaveFlag()
     End Sub
 
 
