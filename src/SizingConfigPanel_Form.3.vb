@@ -52,7 +52,7 @@ Partial Class SizingConfigPanel_Form
     End Sub
 
     Private Sub SizingConfigPanel_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.Icon = System.Drawing.Icon.FromHandle((My.Resources.aft16_Ruler.GetHicon))
+        Me.Icon = CommonControls.IconFromBitmap(My.Resources.aft16_Ruler)
         CommonControls.SetFonts(Me)
         CommonControls.SetFormStyles(Me, 0)
         Me.ControlBox = True
