@@ -380,7 +380,7 @@ Partial Friend Class SizingConfigPanel_Form
 
                     ElseIf (changeType = WorkspaceSizingChangeEnum.workspaceJctChanged Or _
                         changeType = WorkspaceSizingChangeEnum.workspaceJctAndPipeChanged) And _
-                        mostRecentDRObjectType <> sizingpanelObjectTypes.sizingpanelObjectNone Then
+                        mostRecentDDCObjectType <> sizingpanelObjectTypes.sizingpanelObjectNone Then
 
                         RecalcRequired = True
 
