@@ -248,6 +248,7 @@ Partial Class SizingConfigPanel_Form
             Else
                 surface.DrawImage(UndefinedImage, New Point(0, 25))
             End If
+            surface.Dispose()
 
             PNL_SizingButtonPanel.Buttons(index).Properties.Image = drawimage
         Next
@@ -371,6 +372,7 @@ Partial Class SizingConfigPanel_Form
             surface.DrawImage(My.Resources.Sizing_16x16_Undefined, New Point(0, 0))
         End If
         surface.DrawImage(panelIcon, New Point(18, 0))
+        surface.Dispose()
 
         group.SmallImage = drawimage
 
