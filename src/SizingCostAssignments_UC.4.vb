@@ -141,15 +141,15 @@ Partial Friend Class SizingCostAssignments_UC
                         Next
                     End If
                 Case sizecostTypeEnum.sizecostPumps, sizecostTypeEnum.sizecostCVs
+                    ' Four leading columns, one column per group, and one Not in Group column for
+                    ' each of the three categories. Example: 2 material, 1 installation and 0
+                    ' maintenance groups gives 4 + 3 + 3 = 10 columns.
+                    .Cols = 4 + (NumMaxCostPumpMaterialGrp + NumMaxCostPumpInstallGrp + NumMaxCostPumpMaintGrp) + 3
                     .MergeRow(0) = True
                     ' Ends at grdcolMaintenanceStart plus the maintenance group count, which is
                     ' the last column.
                     tempCellRange = GRD_SizeCostAssignments.GetCellRange(0, grdcolMaterialStart, 0, grdcolMaintenanceStart + NumMaxCostPumpMaintGrp)
                     tempCellRange.Data = "Maximum Cost Groups"
-                    ' Four leading columns, one column per group, and one Not in Group column for
-                    ' each of the three categories. Example: 2 material, 1 installation and 0
-                    ' maintenance groups gives 4 + 3 + 3 = 10 columns.
-                    .Cols = 4 + (NumMaxCostPumpMaterialGrp + NumMaxCostPumpInstallGrp + NumMaxCostPumpMaintGrp) + 3
 
                     .MergeRow(1) = True
                     ' Each category band covers its Not in Group column plus its groups, so N
