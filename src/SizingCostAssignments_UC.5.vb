@@ -153,6 +153,10 @@ Partial Friend Class SizingCostAssignments_UC
             Else
                 FRM_ButtonHolder.Visible = True
             End If
+
+            .Row = prevRow
+            .Col = prevCol
+            .ScrollPosition = New Point(prevScrollPos, .ScrollPosition.Y)
         End With
 
         ' Buttons are placed after the holder is resized, since their positions come from the
