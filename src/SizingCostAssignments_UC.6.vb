@@ -125,7 +125,8 @@ Partial Class SizingCostAssignments_UC
                         .DrawBottomBorder(1, grdcolStartGroupNames, 1, grdcolStartGroupNames + TotalNumGroups - 1, 1)
 
                         colcount = grdcolStartGroupNames - 1
-                        For groupcount = 1 To ComponentData.WkspGroups.NumGroups
+                        For groupcount = 1 To TotalNumGroups
+                            colcount = colcount + 1
                             .DrawRightBorder(2, colcount, 1)
                         Next
                     End If
