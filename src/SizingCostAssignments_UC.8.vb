@@ -83,9 +83,9 @@ Partial Class SizingCostAssignments_UC
                         End If
                     End If
                     ' And binds tighter than Or, so a repeat click on the same nonzero sort kind
-                    ' flips the direction. A single-group sort also flips when the same column is
-                    ' clicked again. Any other click restarts ascending.
-                    If sortType = sortTypeEnum.sortTypeSingleGroup And previousSortColumn = SortColumn And previousSortType = sortType Or sortType <> 0 And sortType = previousSortType Then
+                    ' other than single group flips the direction. A single-group sort flips only
+                    ' when the same column is clicked again. Any other click restarts ascending.
+                    If sortType = sortTypeEnum.sortTypeSingleGroup And previousSortColumn = SortColumn And previousSortType = sortType Or sortType <> sortTypeEnum.sortTypeSingleGroup And sortType <> 0 And sortType = previousSortType Then
                         SortAscending = Not SortAscending
                     Else
                         SortAscending = True
@@ -524,8 +524,8 @@ Partial Class SizingCostAssignments_UC
     ''' </summary>
     Private Sub SetupEditGroupingMenus(ByVal CSGRow As Boolean)
         Dim CommonSizeGroupIDX As Integer
-        ' Despite its name this is a count. It decides whether rename and delete are enabled, for
-        ' every object type.
+        ' Despite its name this is a count. It decides whether rename and delete are enabled for
+        ' pipes.
         CommonSizeGroupIDX = GetNumCommonSizeGroups(grouptypeEnum.grouptypeCommonSize)
         ' Swallows the next left grid click, which otherwise would act on the cell under the menu.
         ignoreNextGridClick = True
@@ -597,7 +597,7 @@ Partial Class SizingCostAssignments_UC
                 mDeleteGroup.Text = "Delete Maximum Cost Group"
                 mRenameGroup.Text = "Rename Maximum Cost Group"
                 mAddSelectedtoGroup.Visible = False
-                If CommonSizeGroupIDX > 0 Then
+                If GetNumberOfMaxCostGroups(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps) > 0 Then
                     mDeleteGroup.Enabled = True
                     mRenameGroup.Enabled = True
                 Else
