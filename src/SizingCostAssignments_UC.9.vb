@@ -138,6 +138,7 @@ RETRY:
             Dim dr As System.Windows.Forms.DialogResult = dform.ShowDialog
             If dr = Windows.Forms.DialogResult.OK Then
                 GrpName = .TXT_Name.Text.Trim
+                dform.Dispose()
 
                 Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
                 SuccessfulAdd = WkspGroups.AddGroup(GrpName, GrpType, True)
@@ -151,6 +152,7 @@ RETRY:
                 End If
             Else 'user clicked cancel
                 ' Returning False makes callers skip the grid rebuild and the save flag.
+                dform.Dispose()
                 Return False
             End If
         End With
@@ -397,6 +399,7 @@ RETRY:
                     ' with a material start of 5 and two groups, columns 5 to 7 belong to the
                     ' block and column 5 maps to -1.
                     If SelCol >= grdcolMaterialStart And SelCol <= grdcolMaterialStart + numCSGs Then
+                        NewCSGValue = -1
                         For cindx = grdcolMaterialStart To grdcolMaterialStart + numCSGs
                             If (GetGridRadioButtonState(GRD_SizeCostAssignments, SelRow, cindx) = 1) Then
                                 NewCSGValue = .ColData(cindx)
