@@ -544,6 +544,7 @@ Partial Friend Class SizingCostDatabase_UC
 
         x.ShowDialog()
         Me.MultiplierUnits = x.LBL_Grid.Text
+        x.Dispose()
 
         'Issue a unit change reflection if prevMult and newMult are different strings and a cancel option was not taken
         If prevMult <> Me.MultiplierUnits And Me.MultiplierUnits <> "cancel" Then
@@ -563,6 +564,7 @@ Partial Friend Class SizingCostDatabase_UC
         x.ObjType = 0
         x.ShowDialog()
         Me.ServiceDurationUnits = x.LBL_Grid.Text
+        x.Dispose()
 
         'Issue a unit change reflection if prevDurUnit and DurationUnits are different strings and a cancel option was not taken
         If prevDurUnit <> Me.ServiceDurationUnits And Me.ServiceDurationUnits <> "cancel" Then
