@@ -47,7 +47,7 @@ Partial Friend Class SizingCostDatabase_UC
 				'SELECTIVE UPDATE BASED ON SELECTED ROW AND DEPENDENT PIPES IN DDC
 				'SAMPLE MULTI CASE MODE--------------------------------------------
 				Select Case changeType
-					Case dbChangeType.dbAssignCBDAll, dbChangeType.dbAssignCBDSelected, dbChangeType.dbAssignEDBAll, dbChangeType.dbAssignEDBSelected, dbChangeType.dbModifyMultMaintenance, dbChangeType.dbModifyMultMaterial
+					Case dbChangeType.dbAssignCBDAll, dbChangeType.dbAssignCBDSelected, dbChangeType.dbAssignEDBAll, dbChangeType.dbAssignEDBSelected, dbChangeType.dbAssignCBDCheckSingle, dbChangeType.dbAssignCDBUncheckSingle
 						'assign all and selected cost DB's in multi case mode
 						Dim pipeIndex As Integer = CommonControls.GetGridCellDataInteger(GRD_DBAssignments, row, 0)
 						If pipeIndex > 0 Then
@@ -61,7 +61,7 @@ Partial Friend Class SizingCostDatabase_UC
 			End If
 		ElseIf selectedTab = dbObjectTypeEnum.dbJcts Then 
 			Select Case changeType
-				Case dbChangeType.dbAssignCBDAll, dbChangeType.dbAssignCBDSelected, dbChangeType.dbAssignEDBAll, dbChangeType.dbAssignEDBSelected, dbChangeType.dbModifyMultMaintenance, dbChangeType.dbModifyMultMaterial, dbChangeType.dbModifyMultInstallation
+				Case dbChangeType.dbAssignCBDAll, dbChangeType.dbAssignCBDSelected, dbChangeType.dbAssignEDBAll, dbChangeType.dbAssignEDBSelected, dbChangeType.dbAssignCBDCheckSingle, dbChangeType.dbAssignCDBUncheckSingle
 					' On the junction tab the object index is the grid row's RowData, not
 					' JCTIndex. That keeps the dependent lookup aligned with the row the user
 					' edited.
@@ -174,6 +174,7 @@ Partial Friend Class SizingCostDatabase_UC
 							PipeObj(CommonControls.GetGridCellDataInteger(GRD_DBAssignments, row, 0)).AddCostDB(entry)
 						Next entry
 						For Each ddcIndex As Integer In ddcList
+							PipeObj(ddcIndex).ClearAllCostDBs()
 							For Each entry As String In CostDBs
 								PipeObj(ddcIndex).AddCostDB(entry)
 							Next entry
@@ -214,9 +215,8 @@ Partial Friend Class SizingCostDatabase_UC
 			Case dbChangeType.dbAssignCBDCheckSingle 'assign one cost database DB
 				
 				' When the check leaves every cost-database column in the row checked, the change
-				' is handled as "assign all". The call passes this method's already-shifted row,
-				' and the nested call applies its own shift, so the row recorded as "%ALL%" is
-				' read with both offsets applied.
+				' is handled as "assign all". The call passes the row with this method's shift
+				' undone, so the nested call's own shift reaches the same row.
 				Dim selectRowAllCol As Boolean = True
 				Dim colStartIndex As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + 1
 				Dim colEndIndex As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
@@ -224,7 +224,7 @@ Partial Friend Class SizingCostDatabase_UC
 					If GRD_DBAssignments.GetCellCheck(row, colIndex) <> C1.Win.C1FlexGrid.CheckEnum.Checked Then selectRowAllCol = False
 				Next colIndex
 				If selectRowAllCol Then
-					Call UpdateObjectField(dbChangeType.dbAssignCBDAll, row, col, sEdit, isRangeSet, DBName, localDBIndex)
+					Call UpdateObjectField(dbChangeType.dbAssignCBDAll, row + 2, col, sEdit, isRangeSet, DBName, localDBIndex)
 				Else
 					If selectedTab = dbObjectTypeEnum.dbPipes Then 'ASSIGN SPECIFIC cost database DB's
 						
