@@ -26,6 +26,7 @@ Partial Friend Class SizingCostDatabase_UC
     Private Sub BTN_AddEDB_Click(sender As Object, e As EventArgs) Handles BTN_AddEDB.Click
         Dim EnergyCostForm As New DBCreate_EnergyCost_Form
         EnergyCostForm.ShowDialog(Me)
+        EnergyCostForm.Dispose()
         FlashTicks = 0
         TIM_Flash.Start()
         Setup_Grids(Me.selectedTab)
