@@ -163,6 +163,7 @@ Partial Friend Class SizingCostDatabase_UC
                 PNL_AssignDB.Visible = True
 
                 ' Exit the sub format code
+                LoadFlag = False
                 Exit Sub
 
             Else
