@@ -396,7 +396,7 @@ Partial Friend Class SizingCostDatabase_UC
                             ' gives the junction index.
                             .RowData(.Rows - 1) = i
                             'Initialize check boxes
-                            LoadAssignGridCDBCheckBoxesByRow(i, .Rows - 1, False, False)
+                            LoadAssignGridCDBCheckBoxesByRow(jctArray(i), .Rows - 1, False, False)
                         End If
                     End With
                 Next
