@@ -274,8 +274,8 @@ Partial Friend Class SizingCostDatabase_UC
                         .SetCellCheck(groupRow, dbGRDModifyGeneralColEnum.colNonConforming, C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                         SetGridTextColor(GRD_DBModify, SystemColors.ControlDarkDark, groupRow, dbGRDModifyGeneralColEnum.colCost_NominalCostDB, groupRow, dbGRDModifyGeneralColEnum.colUsed_NominalCostDB)
                         SetGridCellItalic(GRD_DBModify, True, groupRow, dbGRDModifyGeneralColEnum.colCost_NominalCostDB, groupRow, dbGRDModifyGeneralColEnum.colUsed_NominalCostDB)
-                        SetGridRadioButtonState(GRD_DBModify, C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexNoCheckbox, groupRow, dbGRDModifyGeneralColEnum.colCost_NominalCostDB)
-                        SetGridRadioButtonState(GRD_DBModify, C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexNoCheckbox, groupRow, dbGRDModifyGeneralColEnum.colUsed_NominalCostDB)
+                        SetGridRadioButtonState(GRD_DBModify, C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexNoCheckbox, groupRow, dbGRDModifyGeneralColEnum.colUseNoCostGroupModifier)
+                        SetGridRadioButtonState(GRD_DBModify, C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexNoCheckbox, groupRow, dbGRDModifyGeneralColEnum.colDur_NominalCostDB)
 
                         'revert all individual pipes back to "non-conforming" width default settings
                         For cx = groupRow + 1 To .Rows - 1
