@@ -215,11 +215,11 @@ Partial Friend Class SizingCostDatabase_UC
                                 ' its column 6 greys columns 9 and 10.
                                 If GRD_DBModify.GetCellCheck(GetModifyGridParentGroupRowIndexFromChildRowIndex(i), 1) = CheckEnum.Checked Then
                                     SetGridTextColor(GRD_DBModify, System.Drawing.SystemColors.ControlDarkDark, i, 2, i, 5)
-                                    SetGridCellItalic(GRD_DBModify, True, mouseRow, 9, mouseRow, 10)
+                                    SetGridCellItalic(GRD_DBModify, True, i, 2, i, 5)
                                 End If
                                 If GRD_DBModify.GetCellCheck(GetModifyGridParentGroupRowIndexFromChildRowIndex(i), 6) = CheckEnum.Checked Then
                                     SetGridTextColor(GRD_DBModify, System.Drawing.SystemColors.ControlDarkDark, i, 9, i, 10)
-                                    SetGridCellItalic(GRD_DBModify, True, mouseRow, 9, mouseRow, 10)
+                                    SetGridCellItalic(GRD_DBModify, True, i, 9, i, 10)
                                 End If
                                 SetGridCellColor(GRD_DBModify, SystemColors.Control, i, 0)
                                 SetGridCellColor(GRD_DBModify, SystemColors.ControlLight, i, 1)
