@@ -128,9 +128,9 @@ Partial Class SizingCostDatabase_UC
                                 End If
                             End If
 
-                        ' Unlike the other pipe columns, this case does not test OptimizeLevel. A
-                        ' group row's Start is never stored directly at any level, and a child
-                        ' row's Start is always stored.
+                        ' Unlike the other pipe columns, a child row's Start is stored at every
+                        ' level. A group row's Start is stored directly only at level 2, as the
+                        ' other columns are.
                         Case 9 'Service Start duration
                             ' 5/25/05 - Ability to enter range strings on objects
                             ' check for validity of entry
@@ -138,7 +138,8 @@ Partial Class SizingCostDatabase_UC
 
                             ' Don't want the Object's Import/Export status to be 
                             ' affected if the new value is the same as the old value
-                            If (Not .RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowCostGroup And _
+                            If OptimizationData.OptimizeLevel = 2 Or _
+                                    (Not .RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowCostGroup And _
                                     Not .RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowNoCostGroup) Then
 
                                 ' The same thing that has to happen for the Type Data is handled here
