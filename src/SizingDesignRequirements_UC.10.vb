@@ -135,6 +135,7 @@ Partial Friend Class SizingDesignRequirements_UC
                 .AutoSizeCol(1)
             End With
             With GRD_DesignReqApplication
+                If (ActiveDesignReqObjType = constraintTypeEnum.constraintJcts) Then DRIndex += 1
                 .TextMatrix(0, DRIndex) = NewDRName
                 .AutoSizeCol(DRIndex)
             End With
