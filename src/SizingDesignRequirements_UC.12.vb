@@ -25,10 +25,10 @@ Partial Friend Class SizingDesignRequirements_UC
             Return -1
         Else
             For i = (iChildRow - 1) To 0 Step -1
-                ' For ParentRowPipe any header row counts, including a "*Dependent Design Case"
-                ' row. For ParentRowDDC those rows are passed over.
+                ' For ParentRowCSG a "*Dependent Design Case" row is passed over. For the other
+                ' types any header row counts, including that row.
                 If GRD_DesignReqApplication.RowData(i) = 0 And
-                        (ParentRowType = ApplyGridParentRowTypeEnum.ParentRowPipe Or
+                        (ParentRowType <> ApplyGridParentRowTypeEnum.ParentRowCSG Or
                         (GRD_DesignReqApplication.TextMatrix(i, 0) <> "         *Dependent Design Case")) Then
                     ' With ParentRowDDC, reaching a header that is not a dependent design case row
                     ' ends the search with -1.
