@@ -333,6 +333,7 @@ Partial Friend Class SizingDesignRequirements_UC
             'Find beginning of section.
             Dim Index As Integer
             For Index = DRA_MouseRow To 1 Step -1
+                count = .RowData(Index)
                 If count = 0 Then
                     filled = Index
                     Exit For
