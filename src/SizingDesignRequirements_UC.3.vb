@@ -228,6 +228,7 @@ Partial Friend Class SizingDesignRequirements_UC
         Dim FileNum, ReadStatus As Integer
         Dim response As System.Windows.Forms.DialogResult
 
+        FileNum = -1
         Try
             'Open a new file
             response = DisplayOpenFileDialog("Load Design Requirement", "Data Files (*.dat)|*.dat|All Files (*.*)|*.*", ".dat", "*.dat", Me, Nothing)
@@ -271,6 +272,7 @@ Partial Friend Class SizingDesignRequirements_UC
 
             NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
         Catch ex As Exception
+            If FileNum >= 0 Then NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
             ShowMessage(ex, Me, "")
         End Try
 
@@ -297,6 +299,8 @@ Partial Friend Class SizingDesignRequirements_UC
             NewName = .TXT_Name.Text.Trim()
         End With
 
+        ConstraintIndex = CurrentDesignReqIndex
+        OldName = PipeConstraints.ConstraintSet(ConstraintIndex).SetName
         'Modify name of design requirement for its owner object
         PipeConstraints.ConstraintSet(ConstraintIndex).SetName = NewName
         'Finally update all pipe objects that may reference this design req
