@@ -627,7 +627,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     DDCRowIndex = DDCRowIndex + 1
 
                     ' The same single label row rule as for pumps. Cells 1 onward are blanked
-                    ' without a column-count check here.
+                    ' only when constraint columns exist.
                     If JctObj(Count).SpecificJunctionType.optimizeflag = optlevelEnum.optlevelDependentDesignCase And IsFirstRow Then
                         IsFirstRow = False
 
@@ -637,10 +637,12 @@ Partial Friend Class SizingDesignRequirements_UC
 
                         Dim cr As C1.Win.C1FlexGrid.CellRange = New C1.Win.C1FlexGrid.CellRange()
 
-                        cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, CV_DradaVan.Cols - 1)
+                        If CV_DradaVan.Cols > 1 Then
+                            cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, CV_DradaVan.Cols - 1)
 
-                        'clear the text in this row
-                        cr.Data = ""
+                            'clear the text in this row
+                            cr.Data = ""
+                        End If
 
                         CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorNotInGroup))), DDCRowIndex, 0, DDCRowIndex, CV_DradaVan.Cols - 1)
                         CommonControls.SetGridCellDataString(GRD_DesignReqApplication, "DDC", DDCRowIndex, 0)
