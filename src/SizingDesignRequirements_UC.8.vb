@@ -76,6 +76,7 @@ Friend Partial Class SizingDesignRequirements_UC
                 Case 4  'Max/Min
                     SetMaxMinComboList(FilledRow, False)
                 Case Else
+                    Cursor.Current = CurCursor
                     Return
             End Select
 
@@ -104,6 +105,7 @@ Friend Partial Class SizingDesignRequirements_UC
                         CMB_DesignReqEditor.DropDownWidth = ItemLength
                     End If
                 Next
+                g.Dispose()
             End If
         End If
         Cursor.Current = CurCursor
@@ -327,6 +329,8 @@ Friend Partial Class SizingDesignRequirements_UC
 
         Catch ex As Exception
             ShowMessage(ex, Me, "")
+        Finally
+            DRInput.Dispose()
         End Try
     End Sub
 
@@ -492,6 +496,7 @@ Friend Partial Class SizingDesignRequirements_UC
                 End If
                 DeleteResult = .ShowDialog(Me)
             End With
+            DeleteInfo.Dispose()
             ' Cancel returns False before any pipe, set or column is changed.
             If DeleteResult = DialogResult.Cancel Then
                 Return False
@@ -516,9 +521,9 @@ Friend Partial Class SizingDesignRequirements_UC
             ' belongs to this set.
             .ColumnCollection.RemoveRange(DRIndex, 1)
             ' Removing a column shifts later columns left, so every header's cell data is
-            ' recomputed from its header text.
+            ' reset to its new column index.
             For for_index = 1 To .Cols - 1
-                ConstraintType = PipeConstraints.GetConstraintTypeFromText(.TextMatrix(0, for_index))
+                ConstraintType = for_index
                 CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ConstraintType, 0, for_index)
             Next for_index
             .Visible = True
