@@ -52,9 +52,13 @@ Partial Class SizingMethodAdvancedOptions_UC
             ''sequential unconstrained parameters
             FillComboNumbers(CMB_GANumDiscreteAboveOptimum, 1, 6, 1, "", True)
             FillComboNumbers(CMB_DiscretesAroundPenalty, 1, 6, 1, "", True)
-            ' This runs after ArrangeAdvancedOptionControls in the load, so on a full load Forward
-            ' ends up checked whatever DOTCtrlData(20) held.
-            OPT_GradientMethodForward.Checked = True
+            ' This runs after ArrangeAdvancedOptionControls in the load, so on a full load the
+            ' stored DOTCtrlData(20) choice is applied again here; the default button sets Forward.
+            If DefaultButtonFlag = SizingParametersDefaultButtonEnum.None AndAlso OptimizationData.DOTCtrlData(20).ParamVal = -1 Then
+                OPT_GradientMethodCentral.Checked = True
+            Else
+                OPT_GradientMethodForward.Checked = True
+            End If
 
             ''optpk/debug info
             With CMB_DebugSeparator
