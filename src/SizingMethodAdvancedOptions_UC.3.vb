@@ -83,18 +83,18 @@ Partial Class SizingMethodAdvancedOptions_UC
                 TXT_ConstraintTolScaleFactor.Text = OptimizationData.GACtrlData(GACtrlEnum.GACtrlViolatedTolDesignReqScaleFactor).ParamVal
                 TXT_ConstraintTolScaleFactor.Tag = GACtrlEnum.GACtrlViolatedTolDesignReqScaleFactor
 
-            ' For any method outside 1 to 9 these fields are filled from DOT values only when
-            ' empty, so a value and tag left by an earlier call stay in place.
+            ' For any method outside 1 to 9 these fields are filled from DOT values when empty or
+            ' when tagged with another setting, so only a value already tagged for DOT stays.
             Case Else   'these methods follow PS settings
-                If TXT_ObjScaledValue.Text = "" Then
+                If TXT_ObjScaledValue.Text = "" OrElse Not DOTCtrlEnum.DOTCtrlObjScaleValue.Equals(TXT_ObjScaledValue.Tag) Then
                     TXT_ObjScaledValue.Text = OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlObjScaleValue).ParamVal
                     TXT_ObjScaledValue.Tag = DOTCtrlEnum.DOTCtrlObjScaleValue
                 End If
-                If TXT_ConstraintScaleFactor.Text = "" Then
+                If TXT_ConstraintScaleFactor.Text = "" OrElse Not DOTCtrlEnum.DOTCtrlConstraintScaleFactor.Equals(TXT_ConstraintScaleFactor.Tag) Then
                     TXT_ConstraintScaleFactor.Text = OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlConstraintScaleFactor).ParamVal
                     TXT_ConstraintScaleFactor.Tag = DOTCtrlEnum.DOTCtrlConstraintScaleFactor
                 End If
-                If TXT_ConstraintTolScaleFactor.Text = "" Then
+                If TXT_ConstraintTolScaleFactor.Text = "" OrElse Not DOTCtrlEnum.DOTCtrlConstraintTolScaleFactor.Equals(TXT_ConstraintTolScaleFactor.Tag) Then
                     TXT_ConstraintTolScaleFactor.Text = OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlConstraintTolScaleFactor).ParamVal
                     TXT_ConstraintTolScaleFactor.Tag = DOTCtrlEnum.DOTCtrlConstraintTolScaleFactor
                 End If
