@@ -349,7 +349,7 @@ Partial Friend Class SizingMethodAdvancedOptions_UC
     End Sub
 
     Private Sub TXT_GAPopulation_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TXT_GAPopulation.Leave
-        CheckParameterValuesOkayOnLeave(sender, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum, True)
+        CheckParameterValuesOkayOnLeave(sender, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum, False)
     End Sub
 
     Private Sub TXT_GAPopulationMultiplier_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TXT_GAPopulationMultiplier.Enter
