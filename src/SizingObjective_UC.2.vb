@@ -488,6 +488,7 @@ End Sub
             ' In sizing mode, the columns hidden by other modes get their checkboxes back,
             ' unchecked, and the mode colors.
             For i As Integer = 2 To GRD_CostTypes.Rows - 1
+                If i = 4 Then Continue For
                 If GetGridRadioButtonState(GRD_CostTypes, i, 1) = CellCheckedSettings.NoCheckbox Then
                     SetGridRadioButtonState(GRD_CostTypes, CellCheckedSettings.Unchecked, i, 1)
                 End If
