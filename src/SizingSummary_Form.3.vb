@@ -110,12 +110,12 @@ Partial Friend Class SizingSummary_Form
                                                         'create a TagNode object for the pipe tree node
                                                         Dim nTN As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CStr(PipeIdx), True)
 
-                                                        Node = AddNodeToTreeView(TVW_CostDBs, ObjectCostKey, ParentKey, p.NumberAndName(True, 1, False), 7, Nothing)
+                                                        Node = AddNodeToTreeView(TVW_CostDBs, ObjectCostKey, AddLossKey, p.NumberAndName(True, 1, False) & " - " & AddLossDisplayName, 7, Nothing)
                                                         Node.Tag = nTN
                                                     Else
                                                         Dim nTN As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CStr(PipeIdx), True)
 
-                                                        Node = AddNodeToTreeView(TVW_CostDBs, ObjectCostKey, ParentKey, p.NumberAndName(True, 1, False), 10, Nothing)
+                                                        Node = AddNodeToTreeView(TVW_CostDBs, ObjectCostKey, AddLossKey, p.NumberAndName(True, 1, False) & " - " & AddLossDisplayName & "  **no data**", 10, Nothing)
                                                         Node.Tag = nTN
                                                     End If
 
@@ -201,6 +201,7 @@ Partial Friend Class SizingSummary_Form
                 '. . . for each pipe that uses this cost database,
                 For j = 1 To MaxPipeIndex
                     PipeIdx = PipeIndexes(j)
+                    PipeCaption = ""
                     With PipeObj(PipeIdx)
                         ' OptimizeFlag above 2 captions the pipe with its common size group, but
                         ' only when that group name resolves to a range number above 0.
@@ -589,7 +590,14 @@ Partial Friend Class SizingSummary_Form
         SetTreeNodeCounts(TVW_Links)
         SetTreeNodeCounts(TVW_RangeSets)
 
-        DiagramReload(IncludePipes)
+        ' The form takes no input while the diagram is rebuilt: the progress events let other
+        ' handlers run, and a second load or a filter change would clear it mid-layout.
+        Me.Enabled = False
+        Try
+            DiagramReload(IncludePipes)
+        Finally
+            Me.Enabled = True
+        End Try
         ' This selects tab 0 after every reload, whichever tab was showing before.
         SSTab.SelectedIndex = 0
         ' The bounds are recomputed after the reload so that zoom and scrolling fit the new
