@@ -186,7 +186,7 @@ Partial Friend Class SizingSummary_Form
 
         For jnctindex As Integer = 1 To MaxJctIndex
             jindex = JctIndexes(jnctindex)
-            If JctObj(jnctindex).JctType = Junction_Cls.jnctypeEnum.jnctypePump Then
+            If JctObj(jindex).JctType = Junction_Cls.jnctypeEnum.jnctypePump Then
 
                 name = JctObj(jindex).GetMaxCostGroup(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial)
                 ' A group's label nodes are created the first time its name is met, so groups
@@ -195,7 +195,7 @@ Partial Friend Class SizingSummary_Form
                     Dim nametitle = name
                     ' Only the displayed label is replaced. The dictionary key and the
                     ' DiagramTreeNode keep the raw name.
-                    If nametitle = "none" Then
+                    If String.Equals(nametitle, "none", StringComparison.OrdinalIgnoreCase) Then
                         nametitle = "Not in Group"
                     End If
                     Dim TreeNodeName = New System.Windows.Forms.TreeNode(nametitle)
@@ -206,9 +206,9 @@ Partial Friend Class SizingSummary_Form
                     PumpInstallation.Nodes.Add(TreeNodeNameforPumpInstallation)
                     Dim TreeNodetypeMaxCostGroup As DiagramTreeNodeTypeEnum = DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup
                     Dim TreeNodeEnabled As Boolean = True
-                    ' A name of exactly "None" gives the group node the not-in-group type and
-                    ' creates it disabled.
-                    If name = "None" Then
+                    ' A name of "None", in any letter case, gives the group node the not-in-group
+                    ' type and creates it disabled.
+                    If String.Equals(name, "None", StringComparison.OrdinalIgnoreCase) Then
                         TreeNodetypeMaxCostGroup = DiagramTreeNodeTypeEnum.TreeNodeTypeCommonSizeGroupNotIn
                         TreeNodeEnabled = False
                     End If
@@ -228,21 +228,21 @@ Partial Friend Class SizingSummary_Form
                 ' A new pump node is built for each parent because a WinForms TreeNode can belong
                 ' to only one parent. Adding the same instance to a second parent throws.
                 For Each collectiontreenode In MaxCostPumpMaterialGroupNameCollectionTreeNodes
-                    Dim PumpTreeNode = New System.Windows.Forms.TreeNode(JctObj(jnctindex).NumberAndName)
-                    ' The tag holds the loop position jnctindex.
-                    Dim DiagramPumpTreeNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, jnctindex)
+                    Dim PumpTreeNode = New System.Windows.Forms.TreeNode(JctObj(jindex).NumberAndName)
+                    ' The tag holds the junction's array index, which the node details look up.
+                    Dim DiagramPumpTreeNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, jindex)
                     PumpTreeNode.Tag = DiagramPumpTreeNode
                     collectiontreenode.Nodes.Add(PumpTreeNode)
                 Next
             End If
             ' Control valves use their own dictionary, so their group labels are built only under
             ' the control valve root and never mix with the pump groups.
-            If JctObj(jnctindex).JctType = Junction_Cls.jnctypeEnum.jnctypeControlValve Then
+            If JctObj(jindex).JctType = Junction_Cls.jnctypeEnum.jnctypeControlValve Then
 
                 name = JctObj(jindex).GetMaxCostGroup(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial)
                 If Not MaxCostPumpInstallationGroupNameColl.ContainsKey(name) Then
                     Dim nametitle = name
-                    If nametitle = "none" Then
+                    If String.Equals(nametitle, "none", StringComparison.OrdinalIgnoreCase) Then
                         nametitle = "Not in Group"
                     End If
                     Dim TreeNodeName = New System.Windows.Forms.TreeNode(nametitle)
@@ -253,7 +253,7 @@ Partial Friend Class SizingSummary_Form
                     ControlValveInstallation.Nodes.Add(TreeNodeNameforControlValveInstallation)
                     Dim TreeNodetypeMaxCostGroup As DiagramTreeNodeTypeEnum = DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup
                     Dim TreeNodeEnabled As Boolean = True
-                    If name = "None" Then
+                    If String.Equals(name, "None", StringComparison.OrdinalIgnoreCase) Then
                         TreeNodetypeMaxCostGroup = DiagramTreeNodeTypeEnum.TreeNodeTypeCommonSizeGroupNotIn
                         TreeNodeEnabled = False
                     End If
@@ -268,8 +268,8 @@ Partial Friend Class SizingSummary_Form
                 Dim MaxCostControlValveMaterialGroupNameCollectionTreeNodes() As System.Windows.Forms.TreeNode = MaxCostPumpInstallationGroupNameColl(name)
                 ' One new node per parent, for the same single-parent reason as the pump nodes.
                 For Each collectiontreenode In MaxCostControlValveMaterialGroupNameCollectionTreeNodes
-                    Dim ControlValveTreeNode = New System.Windows.Forms.TreeNode(JctObj(jnctindex).NumberAndName)
-                    Dim DiagramControlValveTreeNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, jnctindex)
+                    Dim ControlValveTreeNode = New System.Windows.Forms.TreeNode(JctObj(jindex).NumberAndName)
+                    Dim DiagramControlValveTreeNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, jindex)
                     ControlValveTreeNode.Tag = DiagramControlValveTreeNode
                     collectiontreenode.Nodes.Add(ControlValveTreeNode)
                 Next
