@@ -115,7 +115,7 @@ Partial Friend Class SizingSummary_Form
                     NodeOutOfGroupSized = CommonControls.AddNodeToTreeView(TVW_Links, CNSTRootKey, "NoCommonSizeGroup1", "", 1, Nothing)
                     NodeOutOfGroupSized.Tag = nodeNoCommonGroupSized
                 End If
-                Dim NodePipeCommon = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeIndexesComm, True)
+                Dim NodePipeCommon = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeIndexesNotComm, True)
                 Dim NodePipeCommon2 As TreeNode = CommonControls.AddNodeToTreeView(TVW_Links, "NoCommonSizeGroup1", CNSTPrefixPipes & PipeIndexesNotComm, PipeObj(PipeIndexesNotComm).NumberAndName(True, 1, False), 2, Nothing)
                 NodePipeCommon2.Tag = NodePipeCommon
             Else
@@ -125,7 +125,7 @@ Partial Friend Class SizingSummary_Form
                     NodeOutOfGroupNotSized = CommonControls.AddNodeToTreeView(TVW_Links, CNSTRootKey, "NoCommonSizeGroup2", "", 1, Nothing)
                     NodeOutOfGroupNotSized.Tag = nodeNoCommonGroupNotSized
                 End If
-                Dim NodePipeCommon = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeIndexesComm, True)
+                Dim NodePipeCommon = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeIndexesNotComm, True)
                 Dim NodePipeCommon2 As TreeNode = CommonControls.AddNodeToTreeView(TVW_Links, "NoCommonSizeGroup2", CNSTPrefixPipes & PipeIndexesNotComm, PipeObj(PipeIndexesNotComm).NumberAndName(True, 1, False), 2, Nothing)
                 NodePipeCommon2.Tag = NodePipeCommon
             End If
@@ -186,9 +186,9 @@ Partial Friend Class SizingSummary_Form
                         ' If no node carries the computed key, the target is not in the tree, so
                         ' the pipe goes under a "Broken Links" root instead.
                         If Not CommonControls.FindTreeNodeByNameKey(TVW_Links, ParentKey) Is Nothing Then
-                            Dim NodePRes = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeNumber, True)
+                            Dim NodePRes = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeIndex, True)
                             ParentNode = CommonControls.AddNodeToTreeView(TVW_Links, ParentKey, CNSTPrefixPipeTags & ToSTR(
-                                PipeTags(PipeNumber)), PipeObj(PipeIndex).NumberAndName(True, 1, False) + " -- Dependent Design Link",
+                                PipeIndex), PipeObj(PipeIndex).NumberAndName(True, 1, False) + " -- Dependent Design Link",
                                                              4, Nothing)
                             ParentNode.Tag = NodePRes
                         Else
@@ -385,7 +385,7 @@ Partial Friend Class SizingSummary_Form
                                 ' Pump and control valve nodes carry the display position Index,
                                 ' while pipe nodes carry the array index.
                                 Dim NodePump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, Index, True)
-                                NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(PipeIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 6, Nothing)
+                                NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 6, Nothing)
                                 NewNode.Tag = NodePump
                             Next J
                         End With
@@ -418,7 +418,7 @@ Partial Friend Class SizingSummary_Form
                                 Text = CVSetKey & ToSTR(ConstraintSetIndex)
                                 'Add the control valve
                                 Dim NodeControlValve = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, Index, True)
-                                NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(PipeIndex),
+                                NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(JctIndex),
                                                                   JctObj(JctIndex).NumberAndName(True, 1, False), 7, Nothing)
                                 NewNode.Tag = NodeControlValve
                             Next J
@@ -452,7 +452,7 @@ Partial Friend Class SizingSummary_Form
                                 ConstraintSetIndex = JctConstraints.GetConstraintSetIndex(.ConstraintName(J))
                                 Text = JctSetKey & ToSTR(ConstraintSetIndex)
                                 Dim nodeGeneralJct = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, Index, True)
-                                NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(PipeIndex),
+                                NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(JctIndex),
                                                               JctObj(JctIndex).NumberAndName(True, 1, False), 8, Nothing)
                                 NewNode.Tag = nodeGeneralJct
                             Next J
