@@ -108,9 +108,8 @@ Partial Friend Class SizingSummary_Form
                         ' Only pipes with no group are added here. Pipes in a group appear through
                         ' the group subtrees copied in above.
                         If GetPipeCommonSizeGroupName(PipeIndex) = "None" Then
-                            ' The tag holds ItemIndex, while the tree key at the next line uses
-                            ' PipeIndex.
-                            PP = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ItemIndex, False)
+                            ' The tag holds PipeIndex, as does the tree key at the next line.
+                            PP = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeIndex, False)
                             TVWNode = AddNodeToTreeView(TVW_RangeSets, "NoCommonSizeGroup" & ToSTR(PipeSizeRangeNumber), RangeSetKey & ToSTR(PipeIndex), .NumberAndName(True, 1, False), 2, Nothing)
                             TVWNode.Tag = PP
                         End If
@@ -404,8 +403,11 @@ Partial Friend Class SizingSummary_Form
                 Next
             Case mCopyDatatoClipBoardNode.Name
                 Dim sb1 As New StringBuilder
-                For Each r As DiagramTreeNode In lstNodes
-                    BuildNodeString(r, sb1, r.TreeLevel)
+                For Each g As GoObject In lstNodes
+                    Dim r As DiagramTreeNode = TryCast(g, DiagramTreeNode)
+                    If r IsNot Nothing Then
+                        BuildNodeString(r, sb1, r.TreeLevel)
+                    End If
                 Next
                 System.Windows.Forms.Clipboard.SetText(sb1.ToString)
             Case mCopyDatatoClipBoardTree.Name
