@@ -200,8 +200,8 @@ Public Class SkyfallPhysics
             Y = CType((((CType(pipe.GoPipe.RealLink, Northwoods.Go.GoStroke).GetPoint(1).X - CenterPoints.Item(pipe.Number).X) * Math.Sin(RotationAngleRad * gcount)) + ((CType(pipe.GoPipe.RealLink, Northwoods.Go.GoStroke).GetPoint(1).Y - CenterPoints.Item(pipe.Number).Y) * Math.Cos(RotationAngleRad * gcount)) + CenterPoints.Item(pipe.Number).Y), Single)
             Dim point1 As New PointF(X, Y)
             ' The stored angles feed the cosine and sine in the next SkyfallPipeShorten call.
-            AngleAboutCenter(pipe.Number)(0) += RotationAngleRad * rcount
-            AngleAboutCenter(pipe.Number)(1) += RotationAngleRad * rcount
+            AngleAboutCenter(pipe.Number)(0) += RotationAngleRad * gcount
+            AngleAboutCenter(pipe.Number)(1) += RotationAngleRad * gcount
             CType(pipe.GoPipe.RealLink, Northwoods.Go.GoStroke).SetPoint(0, point0)
             CType(pipe.GoPipe.RealLink, Northwoods.Go.GoStroke).SetPoint(1, point1)
         End Sub
