@@ -262,9 +262,9 @@ Friend Class SolutionProgress_Form
             BTN_Pause.Text = "C" & ChrW(38) & "ontinue"
             ' "C" & ChrW(38) & "ontinue" yields "C&ontinue", making Alt+O the mnemonic.
             BTN_Pause.Image = My.Resources.Media_Controls_Play
-            BTN_ViewOutput.Enabled = False
-            BTN_ViewWorkspace.Enabled = False
-            BTN_ViewGraphs.Enabled = False
+            BTN_ViewOutput.Enabled = True
+            BTN_ViewWorkspace.Enabled = True
+            BTN_ViewGraphs.Enabled = True
             Me.Text = "Solution Progress - Paused"
             Cancelled = False
             Paused = True
