@@ -254,7 +254,7 @@ Partial Module SolveMod
                         If TransValue > GetSpecialOutputFlags(0, True) Then   'Use TransValue when data comes from transient file
                             ' A standard or normal flow factor depends on the row and the time
                             ' step, so it is fetched for each row.
-                            If IsStdNormFlow(Units) Then ConversionFactor = GetStdOrNormConvFactor(objtypesEnum.objtypeTankSummary, Index, x, Units, TimeStep)
+                            If ConvertUnits AndAlso IsStdNormFlow(Units) Then ConversionFactor = GetStdOrNormConvFactor(objtypesEnum.objtypeTankSummary, Index, x, Units, TimeStep)
                             TempArray(x) = ConversionFactor * TransValue
                         Else
                             TempArray(x) = TransValue
@@ -280,7 +280,9 @@ Partial Module SolveMod
                         If TimeStep = 0 Then
                             TempArray(x) = 0
                         ElseIf JctIndex > 0 Then
-                            If TempArray(x) > GetSpecialOutputFlags(0, True) Then
+                            If DownstreamJunctions Is Nothing Then
+                                TempArray(x) = GetSpecialOutputFlags(3, False)
+                            ElseIf TempArray(x) > GetSpecialOutputFlags(0, True) Then
                                 TempArray(x) = ConversionFactor * DownstreamJunctions(JctIndex)
                             End If
                         Else
