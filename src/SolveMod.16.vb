@@ -531,6 +531,7 @@ Partial Module SolveMod
                         SimpleCondition = TransientEventSimpleList.Item(CurrentEventKey)
                     Else
                         EventResults.Add(False)
+                        Continue For
                     End If
 
                     EventResult = CheckNewSimpleEvent(JctIndex, SimpleCondition.Data, CurrentTime)
@@ -649,7 +650,7 @@ Partial Module SolveMod
                         CurrentOperator = .EventOperator
                         ObjectKind = -1
                     Case eventEnum.eventTimeDiff
-                        CurrentValue = CurrentTime
+                        CurrentValue = CurrentTime - JctObj(JctIndex).TimeLastEvent
                         ThresholdValue = .EventValueSolver
                         CurrentOperator = .EventOperator
                         ObjectKind = -1
