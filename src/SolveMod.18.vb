@@ -147,9 +147,10 @@ Partial Module SolveMod
                             If ParamID <> 0 And ParamFoundForTimeStep = False Then
                                 VarUnit = Alert.Units
                                 Select Case FORMMDI.AnalysisType
-                                    Case analysisTypeEnum.analysisTypeSteady
-                                        ' Steady runs have one value, so Value1, Value2 and Value3
-                                        ' are equal and the live check and the message check
+                                    Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
+                                        ' Steady runs, and waterhammer runs whose alerts use the
+                                        ' steady state value, have one value, so Value1, Value2 and
+                                        ' Value3 are equal and the live check and the message check
                                         ' agree.
                                         If ParamID >= 0 Then
                                             GetJctOutputVars(Value, ParamID, VarUnit, EOrderIndx, True, -1, UseOutputFileOnly, 3, True)
