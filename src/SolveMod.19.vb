@@ -95,7 +95,7 @@ Partial Module SolveMod
                   Units = .Units
 
                   Select Case FORMMDI.AnalysisType
-                    Case analysisTypeEnum.analysisTypeSteady
+                    Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
                       If CalcOutputParamID >= 0 Then
                         GetPumpSumOutputVars(1, New Integer() {0, JN}, Profile, CalcOutputParamID, Units, 1, CalibrationInoperative, True, TimeStep, UseOutputFileOnly)
                       End If
