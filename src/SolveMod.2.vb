@@ -165,13 +165,13 @@ Partial Module SolveMod
                     ptr = ptr + 1
                     ObjectType(ptr) = ComponentData.objtypesEnum.objtypeLoss    'this is the row for the pipe's fittings
                     ObjectItemIndx(ptr) = ItemIndx
-                    If ItemIndx > 1 Then
+                    If ObjectType(ptr - 1) = ComponentData.objtypesEnum.objtypeLoss Then
                         If MSPipeOutput.ObjTag(ObjectItemIndx(ptr)) <> MSPipeOutput.ObjTag(ObjectItemIndx(ptr - 1)) Then
                             'not consec pipes so increment level count
                             CurrentSubtotalLevel = CurrentSubtotalLevel + 1
                         End If
                     Else
-                        ' A loss row for the first pipe always opens a new level, which keeps the
+                        ' The first trailing loss row always opens a new level, which keeps the
                         ' trailing loss rows apart from the junction group.
                         CurrentSubtotalLevel = CurrentSubtotalLevel + 1
                     End If
@@ -518,12 +518,12 @@ Partial Module SolveMod
 
             .TextMatrix(0, FixedCols - 1) = CellText
 
+            CommonControls.SetGridColAlignment(FORMOutput.GRD_CostReport, C1.Win.C1FlexGrid.TextAlignEnum.CenterBottom, FixedCols - 1, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter)
+
             ' The label column is left-aligned only when data rows exist below the header.
             If .Rows > 1 Then
                 CommonControls.SetGridColAlignment(FORMOutput.GRD_CostReport, C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, 0, 1, -1)
             End If
-
-            CommonControls.SetGridColAlignment(FORMOutput.GRD_CostReport, C1.Win.C1FlexGrid.TextAlignEnum.CenterBottom, FixedCols - 1, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter)
 
             For ColIndx = 1 To NumCostParams
 
