@@ -162,13 +162,15 @@ Partial Module SolveMod
                                 If ParamID <> 0 And Not ValvePosOut Then
                                     BadValue = .Units
                                     Select Case GlobalDeclarations.FORMMDI.AnalysisType
-                                        Case analysisTypeEnum.analysisTypeSteady
+                                        Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
                                             If ParamID >= 0 Then
                                                 Dim JunctionObjIndex(1) As Integer
                                                 ' The signed entry is passed rather than k, so the
                                                 ' callee receives the second-pass marker.
                                                 JunctionObjIndex(1) = ValveJctArray(m)
                                                 GetValveSumOutputVars(1, JunctionObjIndex, ParamValue, ParamID, BadValue, 1, True, TimeStep, UseOutputFileOnly)
+                                            Else
+                                                ParamValue(1) = Common_Mod.GetSpecialOutputFlags()
                                             End If
                                             ' A steady run has one value, so the error check and
                                             ' both message checks all compare that same number.
