@@ -218,7 +218,7 @@ Partial Module SolveMod
                                                                     ErrorMsg.Add(StripAvg(ToSTR(.Value) & " " & GetCustomDisplayUnit(HexSumOutputParams(.Parameter).UnitType, .Units)))
                                                                 End If
                                                                 ErrorMsg.Add(JctObj(j).NumberAndName(False, 1, True) & TestDesc)
-                                                                MsgType = MessageMgr.messageTypeEnum.DAHeatExMinSteady
+                                                                MsgType = MessageMgr.messageTypeEnum.DAHeatExMaxSteady
                                                             End If
                                                         Else
                                                             If .Parameter >= 0 Then
@@ -229,7 +229,7 @@ Partial Module SolveMod
                                                                     ErrorMsg.Add(StripAvg(ToSTR(.Value) & " " & GetCustomDisplayUnit(HexSumOutputParams(.Parameter).UnitType, .Units)))
                                                                 End If
                                                                 ErrorMsg.Add(JctObj(j).NumberAndName(False, 1, True) & TestDesc)
-                                                                MsgType = MessageMgr.messageTypeEnum.DAHeatExMin
+                                                                MsgType = MessageMgr.messageTypeEnum.DAHeatExMax
                                                             End If
                                                         End If
                                                         If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
