@@ -507,6 +507,7 @@ Partial Module SolveMod
         End With
         ' The dialog is modal, so this call returns only when it is closed.
         AskFrm.ShowDialog()
+        AskFrm.Dispose()
     End Sub
 
     ''' <summary>
