@@ -206,7 +206,7 @@ Partial Module SolveMod
                 Else
                     CommonControls.SetGridColAlignment(FORMOutput.GRD_PipeOptOutput, C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, ColNum, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterTop)
                 End If
-                With PipeOutputParams(OutputParamIndex(ColNum))
+                With PipeOptOutputParams(OutputParamIndex(ColNum))
                     If (.UnitType >= 0) Then
                         UnitIndex = GetUnitIndex(.UnitType, ParamUnitType(ColNum))
                     Else
