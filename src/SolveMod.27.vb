@@ -657,9 +657,9 @@ Partial Module SolveMod
             End With
 
             ' Coil factor, applied only above laminar flow. For example,
-            ' mdot·ReynoldsConstant·Coil_D_Ratio² = 1000 multiplies f by 1000^0.05 ≈ 1.41.
+            ' mdot/ReynoldsConstant·Coil_D_Ratio² = 1000 multiplies f by 1000^0.05 ≈ 1.41.
             If PipeObj(ipipe).Geometry = Pipe_Cls.PipeGeometryEnum.PG_CoiledPipe And mdot > PipeObj(ipipe).TransLaminar_MassFlow Then
-                ftrans1 = ftrans1 * (mdot * PipeObj(ipipe).ReynoldsConstant * PipeObj(ipipe).Coil_D_Ratio ^ 2) ^ 0.05  'Multiply by a factor for coiled tubes
+                ftrans1 = ftrans1 * (mdot / PipeObj(ipipe).ReynoldsConstant * PipeObj(ipipe).Coil_D_Ratio ^ 2) ^ 0.05  'Multiply by a factor for coiled tubes
             End If
 
             ' DesignFactor is applied last, after the coil factor.
