@@ -153,8 +153,8 @@ Partial Module SolveMod
             g2Kfac = g2Kfac * (PipeObj(NegPipeIndex).Area(diaChangeEnum.diaSolver) / PipeObj(NegPipeIndex).Area(diaChangeEnum.diaSolverReduced)) ^ 2
         ElseIf PipeIndex > 0 And NegPipeIndex > 0 And JctObj(JctIndex).NumberOfPipes = 2 Then
             g2KJct1 = KJct(JctIndex, PipeIndex, PipeObj(PipeIndex).OutputFlowPipe, 0, -1, g2Kfac)
-            g2KJct1 = KJct(JctIndex, NegPipeIndex, PipeObj(NegPipeIndex).OutputFlowPipe, 0, -1, g2KJct2)
-            g2Kfac = g2Kfac + g2KJct2
+            g2KJct2 = KJct(JctIndex, NegPipeIndex, PipeObj(NegPipeIndex).OutputFlowPipe, 0, -1, g2KJct2)
+            g2Kfac = g2KJct1 + g2KJct2
         Else
             ' -1 marks a pipe layout not handled above. The branch-type case tests for it and
             ' returns the special output flag instead.
@@ -395,6 +395,7 @@ Partial Module SolveMod
                     End If
                     If JctObj(JctIndex).SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypeXYInterpolation Then
                         FlowVariable = FindFlowVariable(JctIndex, PipeIndex, FlowType, mdot, PipeAreaForLoss, -1)
+                        Index = FindPipeEndpoint(PipeIndex, JctIndex)
                         If LossType = 3 And FlowType = modSolverData.CurveFitTypeEnum.Q_Factor Then
                             Index = FindPipeEndpoint(PipeIndex, JctIndex)
                             ' For this loss type a volumetric flow is divided by the reference
