@@ -747,6 +747,7 @@ Partial Module SolveMod
                                 End If
 
                             End If
+                            TempPipeIndex = JctObj(JctIndex).GetFirstOpenUpstreamPipeIndex(False)
 
                             ' Type 16 takes its sign from the signed pipe index. If the chosen
                             ' pipe is under a special condition and pipe 2 is not, pipe 2 and its
@@ -1093,7 +1094,7 @@ Partial Module SolveMod
                             If JctObj(JctIndex).CdASolver(True) = 0 Then
                                 TempArray(x) = GetSpecialOutputFlags(3, False)
                             ElseIf TempTotalFlowThruJct = 0 Then
-                                TempArray(x) = DensityStaticInPipe(TempPipeIndex, 2, -1.0E+20)
+                                TempArray(x) = ConvertFactor * DensityStaticInPipe(TempPipeIndex, 2, -1.0E+20)
                             Else
                                 ' Junctions with their own equation take the negated net inflow
                                 ' and the junction static temperature. All others use the pipe
