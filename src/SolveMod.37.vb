@@ -351,7 +351,7 @@ Partial Module SolveMod
                 Case modCompileInputs.funcPipeObjIdxEnum.JCT_PUMP
                     ' Only pump control states of 5 or more can fix a leg pressure.
                     If Not Pump_Mod.PumpCtrlState(JctIndex) < 5 Then
-                        If LegIndex = PipeObj(.PipeIndex(2)).PipeInWhichLeg Then
+                        If LegIndex = PipeObj(.PipeIndex(2)).PipeInWhichLeg Or LegIndex = PipeObj(.PipeIndex(1)).PipeInWhichLeg Then
                             If JctIsControlDischargePressurePump(JctIndex) Then
                                 If LegIndex = PipeObj(.PipeIndex(2)).PipeInWhichLeg Then
                                     Return True
