@@ -260,21 +260,19 @@ Partial Module SolveMod
                 If PIndex = 0 Then Continue For
 
                 With PipeObj(PIndex)
-                    If Math.Abs(.OutputFlowPipe) > MFJ Then
-                        ' FlowType 0 divides by static density at the junction end, which gives
-                        ' volumetric flow. For example, flow 10 and density 2 give 5. Any other
-                        ' FlowType returns mass flow.
-                        If FlowType = 0 Then 'mass flow input
-                            If JctObj(JctIndex).PipeIndexSigned(i) > 0 Then 'If in to jct
-                                VF = Math.Abs(.OutputFlowPipe) / DensityStaticInPipe(PIndex, 2)
-                            Else
-                                VF = Math.Abs(.OutputFlowPipe) / DensityStaticInPipe(PIndex, 1)
-                            End If
-                            MFJ = CSng(VF)
+                    ' FlowType 0 divides by static density at the junction end, which gives
+                    ' volumetric flow. For example, flow 10 and density 2 give 5. Any other
+                    ' FlowType returns mass flow.
+                    If FlowType = 0 Then 'mass flow input
+                        If JctObj(JctIndex).PipeIndexSigned(i) > 0 Then 'If in to jct
+                            VF = Math.Abs(.OutputFlowPipe) / DensityStaticInPipe(PIndex, 2)
                         Else
-                            MFJ = CSng(Math.Abs(.OutputFlowPipe))
+                            VF = Math.Abs(.OutputFlowPipe) / DensityStaticInPipe(PIndex, 1)
                         End If
+                    Else
+                        VF = Math.Abs(.OutputFlowPipe)
                     End If
+                    If VF > MFJ Then MFJ = CSng(VF)
 
                 End With
 
@@ -718,6 +716,7 @@ Partial Module SolveMod
         End If
 
         If BatchFlagSavePDFFile Then
+            Err.Clear()
             OutFileExt = "pdf"
             iLocation = ProjectPathName.LastIndexOf("\")
             If Not iLocation = -1 Then
@@ -733,8 +732,8 @@ Partial Module SolveMod
                 OutputPDFFilePathName = strDir & "\" & OutputPDFFilePathName
                 Call SaveOutputPDFFile(OutputPDFFilePathName)
             End If
-            ' Err is not cleared before the PDF save. An error still set from the data file save
-            ' also sends the PDF to the default name.
+            ' Err is cleared before the PDF save. An error from the PDF save sends the PDF to the
+            ' default name.
             If String.IsNullOrEmpty(ComponentData.ScenarioMgr.ActiveScenario.ScenarioOutputFileName) Or Err.Number > 0 Then
                 ' OutputFilePathName is blanked for CreateDefaultOutfileName and then restored.
                 ' This keeps the data file path for the status lines written below.
