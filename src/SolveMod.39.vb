@@ -58,8 +58,8 @@ Partial Module SolveMod
             For LegIndex = 1 To NumSolverLegObjs
                 Debug.Write("Leg=" & CStr(LegIndex) & ", Junctions: ")
                 If FilePrint Then Print(PrintFileNumber, "Leg=" & CStr(LegIndex) & ", Junctions: ")
-                Debug.Print(CStr(JctObj(SolverLegObj(LegIndex).FirstJctIndex).Number) & CStr(JctObj(SolverLegObj(LegIndex).LastJctIndex).Number))
-                If FilePrint Then PrintLine(PrintFileNumber, CStr(JctObj(SolverLegObj(LegIndex).FirstJctIndex).Number) & CStr(JctObj(SolverLegObj(LegIndex).LastJctIndex).Number))
+                Debug.Print(CStr(JctObj(SolverLegObj(LegIndex).FirstJctIndex).Number) & ", " & CStr(JctObj(SolverLegObj(LegIndex).LastJctIndex).Number))
+                If FilePrint Then PrintLine(PrintFileNumber, CStr(JctObj(SolverLegObj(LegIndex).FirstJctIndex).Number) & ", " & CStr(JctObj(SolverLegObj(LegIndex).LastJctIndex).Number))
             Next LegIndex
             Debug.Print(" ")
             If FilePrint Then PrintLine(PrintFileNumber, " ")
@@ -91,7 +91,7 @@ Partial Module SolveMod
             End With
         Next LegIndex
 
-        FileClose(PrintFileNumber)
+        If FilePrint Then FileClose(PrintFileNumber)
 
     End Sub
 
