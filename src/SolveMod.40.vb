@@ -177,6 +177,7 @@ Partial Module SolveMod
 
                         Dim FileNum = FreeFile()
                         FileOpen(FileNum, GlobalDeclarations.FORMMDI.CMDialogOpen.FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                        Try
                         ' The first row of the batch list file is skipped. Each later row is taken
                         ' as a model path, relative to scenarioParentDir unless it is already
                         ' absolute.
@@ -200,7 +201,9 @@ Partial Module SolveMod
 
                         End While
 
+                        Finally
                         FileClose(FileNum)
+                        End Try
                     End If
                 Else
                     If ProjectName.Trim.Length <> 0 Then
@@ -528,8 +531,8 @@ Partial Module SolveMod
 
                         If ModelLoadError = ModelLoadErrorEnum.FluidsHaveBeenUpdated Then
                             BatchErrorArrayString = "  - ** Fluids have been updated **"
+                            AddStringToBatchErrorArray(BatchErrorArrayString)
                         End If
-                        AddStringToBatchErrorArray(BatchErrorArrayString)
                     End If
 
                     BatchErrorArrayString = " "
