@@ -714,7 +714,7 @@ CheckOpt:   ' START GOAL SEEK OPTIMIZATION LOOP
 
                     ' CHECK FOR TOO MANY INTERNAL ITERATIONS.
                     '--------------------------------------------------------------------------------------
-                    If NumTransientIterations >= ComponentData.TransientControl.MaxIterations OrElse SolverError = SolverErrorEnum.TRANSIENT_ITERATION_ERROR Then
+                    If (Not TankContentsChanged AndAlso NumTransientIterations >= ComponentData.TransientControl.MaxIterations) OrElse SolverError = SolverErrorEnum.TRANSIENT_ITERATION_ERROR Then
                         TransOutFile.CloseAndDeleteFile()
                         SolverError = SolverErrorEnum.TRANSIENT_ITERATION_ERROR
                         GoTo EndRun
