@@ -62,6 +62,7 @@ Partial Module SolveMod
             End If
             SolverError = SolverErrorEnum.INCONSISTENT_TRANSIENT_ERROR
         End If
+        I.Dispose()
     End Sub
 
     'Purpose:  To calculate the resistance of each "Leg" (pipe between junctions with resistance of a constrictor)
@@ -143,7 +144,7 @@ Partial Module SolveMod
                     ' 5 = 263.35, which is brought into band as 26.335.
                     DValue = LocalRatioToUse * Leg - .JctIndexAtEndPoint(1) - .JctIndexAtEndPoint(2)
                     DValue = Abs(DValue)
-                    If RatioToUse <= 0 Then
+                    If DValue <= 0 Then
                         DValue = 53.67
                     ElseIf DValue > AutoDetectMultiplier Then
                         Do
@@ -418,12 +419,12 @@ Partial Module SolveMod
         End If
         SetSolverObjConnectionIndexes(ComponentData.objtypesEnum.objtypeBoth, 0)
         Call DetermineLegsNew(True, False)
-        If NumSolverLegObjs = 0 Then Exit Sub
         If OutputData.IsThereOutput = -1 Then
             For JctIndex = 1 To MaxJctIndex
                 JctObj(JctIndex).PutJctState(oldJctStatus(JctIndex))
             Next JctIndex
         End If
+        If NumSolverLegObjs = 0 Then Exit Sub
         FORMWorkspace.DiagramWS.Selection.Clear()
         ' The flags are cleared first. SelectedObjs still lists the old selection until
         ' SetSelectedArrays rebuilds it, so the loops below read the original picks.
