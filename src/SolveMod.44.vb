@@ -273,7 +273,7 @@ Partial Module SolveMod
                 Case SolverErrorEnum.TRANSIENT_INPUT_ERROR
                     ErrorMessage = "Error in transient input data."
                 Case SolverErrorEnum.NO_STEADY_SOLUTION_ERROR
-                    ErrorMessage = ModelErrorMessage
+                    ErrorMessage = "No steady state solution was found."
                 Case SolverErrorEnum.IMPROPER_PARTIAL_PIPE
                     ErrorMessage = "Improper use of partially full pipe feature."
                 Case SolverErrorEnum.WEIR_ITERATION_ERROR
