@@ -391,8 +391,8 @@ Partial Module SolveMod
                                 JctObj(JctNum).FlowJct = .Flow * Convert_To_lbm_s(.FlowUnits, -1, JctNum)
                             End If
                             ' Flows with the positive-out position are stored negated. This is
-                            ' applied whether or not FlowType is FLOW_ASSIGNED.
-                            If .Position = FLOW_POSITIVE_OUT Then
+                            ' applied only when FlowType is FLOW_ASSIGNED.
+                            If .FlowType = FLOW_ASSIGNED And .Position = FLOW_POSITIVE_OUT Then
                                 JctObj(JctNum).FlowJct = -JctObj(JctNum).FlowJct
                             End If
                         Else
