@@ -275,11 +275,13 @@ Partial Module SolveMod
                 Case 12    ' Orifice
                     With JctObj(JctNum).JOrifice
                         ' Set pressures.
-                        If (IsHeatTransferModeled() And Is_Exit_Type(JctNum) And SetPressureTemperature) Then
+                        If (Is_Exit_Type(JctNum) And SetPressureTemperature) Then
                             JctObj(JctNum).OutputPressureStag = ConvertPressure(.BackPressure, .BackPressureUnits, "psia", -1)
                             JctObj(JctNum).OutputPressureStatic = JctObj(JctNum).OutputPressureStag
-                            JctObj(JctNum).OutputTemperatureStag = ConvertTemperature(.BackTemperature, .BackTemperatureUnits, "")
-                            JctObj(JctNum).OutputTemperatureStag = TemperatureLimit(JctObj(JctNum).OutputTemperatureStag)
+                            If (IsHeatTransferModeled()) Then
+                                JctObj(JctNum).OutputTemperatureStag = ConvertTemperature(.BackTemperature, .BackTemperatureUnits, "")
+                                JctObj(JctNum).OutputTemperatureStag = TemperatureLimit(JctObj(JctNum).OutputTemperatureStag)
+                            End If
                         End If
                     End With
 
