@@ -253,7 +253,7 @@ Partial Module SolveMod
                             ' Boundaries holding a fixed flow stay unselected so their fixed-flow
                             ' solution is not reset.
                             If JctObj(sJct).NumLegsAtJct <= 2 Then
-                                If (JctObj(sJct).JctType = IOFlowModule.ObjectTypeEnum.otJctPresKnown Or JctObj(sJct).JctType = IOFlowModule.ObjectTypeEnum.otJctTerminator) And JctObj(sJct).SystemCurveIsFixedFlow = False Then
+                                If (JctObj(sJct).JctType = IOFlowModule.ObjectTypeEnum.otJctPresKnown Or JctObj(sJct).JctType = IOFlowModule.ObjectTypeEnum.otJctTerminator) And JctObj(sJct).SystemCurveIsFixedFlow = True Then
                                     'don`t want to reset the fixed flow solution
                                 ElseIf JctObj(sJct).JctType = IOFlowModule.ObjectTypeEnum.otJctBranch Then
                                     If UnitsExist(JctObj(sJct).JBranch.BoundaryFlowUnits) = True And JctObj(sJct).JBranch.BoundaryFlow <> 0.0# Then
