@@ -604,7 +604,7 @@ Partial Module SolveMod
 
         SOLVMOD2.ReverseResultsForBackflowPipes() 'if flow is opposite wrt the directional nature of the pipe, reverse results
         'End if the number of iterations exceeds the maximum
-        If INEPF >= maxIter Then
+        If INEPF > maxIter Then
             If (RunSolverFlag = runsolverEnum.runsolverGraph) Or (FORMMDI.gscAccess = gscAccessEnum.gscAccessUse And TotalOptimizationCalls > 0) Or (CurrentOptimizationStatus >= 1) Then
                 ErrorFlag = True
             Else
