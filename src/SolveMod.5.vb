@@ -569,8 +569,7 @@ Partial Module SolveMod
                 End If
             Next
             ' No pressure set gives NoPressure. One set gives SetPressure when it is also the only
-            ' boundary set, otherwise CalcPressure. Two sets give NotIsolated. Counts above two
-            ' match no branch here.
+            ' boundary set, otherwise CalcPressure. Two or more sets give NotIsolated.
             If NumPressSets = 0 Then
                 SolverLoopObj(LoopIndex).LoopType = Loop_Cls.looptypeEnum.looptypeNoPressure
             ElseIf NumPressSets = 1 Then
@@ -579,7 +578,7 @@ Partial Module SolveMod
                 Else
                     SolverLoopObj(LoopIndex).LoopType = Loop_Cls.looptypeEnum.looptypeCalcPressure
                 End If
-            ElseIf NumPressSets = 2 Then
+            ElseIf NumPressSets >= 2 Then
                 SolverLoopObj(LoopIndex).LoopType = Loop_Cls.looptypeEnum.looptypeNotIsolated
             End If
         Next
