@@ -56,10 +56,11 @@ Partial Module SolveMod
         '130316 convert pressure units to same units before comparing (greater than etc.)
         Dim EventTime As Single = CurrentTimeStep * DeltaTime + ComponentData.TransientControl.StartTimeSeconds
 
-        ' Leaving here returns False, the Boolean default, because the function result is only
-        ' assigned at the end. No junction state is touched on this path.
+        ' Leaving here returns True, meaning nothing changed. No junction state is touched on
+        ' this path.
         If (FORMMDI.APS_ANS_SizingMode > 1) = True And (Optimization_Mod.OptimizationData.OptimizeLevel >= 4) Then
             'do not check special junctions, these may change during optimization
+            SpecialJctStatus = True
             Exit Function
         End If
 
