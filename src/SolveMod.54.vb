@@ -346,8 +346,10 @@ Partial Module SolveMod
                     result = 0.0#
                 Else
                     End1 = Pipe4
-                    Temp = FindPipeEndpoint(End1, JctIndex)
-                    VelP = FlowPipeTee(3) / (PipeObj(End1).Area(diaChangeEnum.diaSolverReduced) * DensityStaticInPipe(End1, Temp, FlowPipeTee(3)))
+                    End3 = FindPipeEndpoint(End1, JctIndex)
+                    VelP = FlowPipeTee(3) / (PipeObj(End1).Area(diaChangeEnum.diaSolverReduced) * DensityStaticInPipe(End1, End3, FlowPipeTee(3)))
+
+                    Temp = FindPipeEndpoint(PipeIndex, JctIndex)
 
                     If PipeIndex = Pipe2 Then
                         If FlowPipeTee(1) < MinPressure * FlowPipeTee(3) Then
