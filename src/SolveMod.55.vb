@@ -420,9 +420,11 @@ Partial Module SolveMod
 
                         Else
                             Ndx = SideInd
-                            PipeEndToLook = FindPipeEndpoint(Ndx, JctIndex)
+                            SideEndToLook = FindPipeEndpoint(Ndx, JctIndex)
                             BranchVelocity = FlowPipeTee(3) / (GlobalDeclarations.PipeObj(Ndx).Area(GlobalDeclarations.diaChangeEnum.diaSolverReduced) * _
-                                             DensityStaticInPipe(Ndx, PipeEndToLook, FlowPipeTee(3)))
+                                             DensityStaticInPipe(Ndx, SideEndToLook, FlowPipeTee(3)))
+
+                            PipeEndToLook = FindPipeEndpoint(PipeIndex, JctIndex)
                             If PipeIndex = BarInd Then
                                 'minimum flow in each leg
                                 If FlowPipeTee(1) < MinFlowSplit * FlowPipeTee(3) Then
