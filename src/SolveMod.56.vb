@@ -420,7 +420,7 @@ Partial Module SolveMod
                     IdxJct = CInteger(TempString2)
                     If IdxJct > 0 Then
                         Jct = JctIndexFromTag(IdxJct)
-                        JctObj(Jct).TransientDataExtrapolated = True
+                        If Jct > 0 Then JctObj(Jct).TransientDataExtrapolated = True
                     End If
                 End While
             Case 7
