@@ -65,6 +65,7 @@ Partial Module SolveMod
 			' file is opened, so exiting here leaves the existing output untouched.
 			If (ScenarioMgr.NumMSOutputScenarios > 250) Then
 				ShowMessage("Cannot display more than 250 scenarios at once. Please reduce the number of scenarios in Output Control.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing, 0)
+				FORMOutput.LoadingResults = False
 				Exit Sub
 			End If
 
@@ -202,6 +203,7 @@ Partial Module SolveMod
 					ShowNoOutputCaution()
 
 					TransOutFile.CloseFile(False)
+					FORMOutput.LoadingResults = False
 					Exit Sub
 				End If
 			End If
