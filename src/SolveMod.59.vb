@@ -134,9 +134,11 @@ Partial Module SolveMod
                                 Exit Do
                             End If
                         Else
-                            ' A junction with two pipes or fewer is passed straight through. The
+                            ' A junction with two pipes is passed straight through, and one with a
+                            ' single pipe ends the trace. The
                             ' side is chosen from the sign of the junction's pipe number, not from
                             ' flow, and closed pipes are not checked here.
+                            PipeIndex = PipeIndex1
                             For i = 1 To JctObj(JctIndex).NumberOfPipes
                                 ' For pass through junctions - only 2 pipes
                                 If Not JctObj(JctIndex).PipeIndex(i) = PipeIndex1 Then
@@ -149,6 +151,7 @@ Partial Module SolveMod
                                     End If
                                 End If
                             Next i
+                            If PipeIndex = PipeIndex1 Then Exit Do
                             PipeIndex1 = PipeIndex
                             PipeNumber1 = PipeNumber
                         End If
