@@ -205,6 +205,7 @@ Partial Module SolveMod
                 Dum += QForPipe
                 If QStdMakeup(j) > 0 Then
                     If JctObj(j).JctType = 1 Then
+                        GetJctOutputVars(HMakeup, 19, "BTU/lbm", j, True, -1, False, 3, True)
                     Else
                         GetJctOutputVars(HMakeup, 19, "BTU/lbm", j, True, -1, False, 3, True)
                     End If
