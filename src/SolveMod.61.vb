@@ -80,7 +80,7 @@ Partial Module SolveMod
                             ' A token is appended only if it does not already occur in
                             ' ClosedByTag, so repeated calls add nothing once every token is
                             ' present.
-                            If ClosedByTag.IndexOf(LocalJctClosedByTag) = -1 Then
+                            If Not ClosedByTagHasToken(ClosedByTag, LocalJctClosedByTag) Then
                                 ClosedByTag = ClosedByTag & LocalJctClosedByTag
                                 Changed = True
                             End If
@@ -92,6 +92,18 @@ Partial Module SolveMod
         Next
 
     End Sub
+
+    ''' <summary>
+    ''' True when Token occurs in Tag as a whole token, that is followed by "J", "P" or the end.
+    ''' </summary>
+    Private Function ClosedByTagHasToken(ByVal Tag As String, ByVal Token As String) As Boolean
+        Dim Pos As Integer = Tag.IndexOf(Token)
+        Do While Pos <> -1
+            If Pos + Token.Length = Tag.Length OrElse Tag(Pos + Token.Length) = "J"c OrElse Tag(Pos + Token.Length) = "P"c Then Return True
+            Pos = Tag.IndexOf(Token, Pos + 1)
+        Loop
+        Return False
+    End Function
 
     ''' <summary>
     ''' Flow-weighted mean stagnation temperature of the legs whose flow enters the junction. For
