@@ -198,9 +198,8 @@ Partial Module SolveMod
 		End If
 
 		' For example, with MaxIterBetweenFlowChangeLowering = 50, the 51st call without a new
-		' low triggers this block. The count then starts over.
+		' low triggers this block. The count starts over when relaxation is lowered.
 		If NumIterationsSinceFlowChangeLowered > SolutionData.MaxIterBetweenFlowChangeLowering Then
-			NumIterationsSinceFlowChangeLowered = 0
 
 			If (SolutionData.RelaxationType = SolveInfoClass.RelaxationTypeEnum.AutomaticRelaxation) Or (SolutionData.UseAutoRelaxWhenFixed) Then
 
@@ -246,6 +245,8 @@ Partial Module SolveMod
 						End If
 					End If
 				End If
+
+				If Not String.IsNullOrEmpty(RelaxString) Then NumIterationsSinceFlowChangeLowered = 0
 
 				If ShowFormIterateMessages Then
 					If Not String.IsNullOrEmpty(RelaxString) Then
@@ -683,6 +684,7 @@ Partial Module SolveMod
 						PressureRequiredOnJunctionForm.ShowDialog()
 					End If
 				End If
+				PressureRequiredOnJunctionForm.Dispose()
 
 			End If
 
