@@ -549,7 +549,7 @@ Partial Module SolveMod
                     For Leg = 1 To JctObj(JctIndex).NumLegsAtJct
                         OtherLeg = JctObj(JctIndex).LegsAtJct(Leg)
                         If LegIndex <> OtherLeg And
-                           SolverLegObj(LegIndex).LegType <> SolverLegObject.legtypeEnum.legtypeClosed Then
+                           SolverLegObj(OtherLeg).LegType <> SolverLegObject.legtypeEnum.legtypeClosed Then
                             Found = False
                             Exit For
                         End If
