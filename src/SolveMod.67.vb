@@ -279,9 +279,9 @@ Partial Module SolveMod
 
                             TempArray.Add(TimeText)
                             If OutputData.TimeFormatIndex = 0 Then 'elapsed time
-                                ' This assumes OrderMedium.TimeValue is 2. The time text is the
-                                ' third entry, after the name and the flow value.
-                                TempArray(OrderMedium.TimeValue) = TempArray(OrderMedium.TimeValue) & " " & GetCustomDisplayUnit(measurementtypeenum.TimeMeas, OutputData.TimeFormat)
+                                ' The time text is the last entry, after any name and flow
+                                ' value.
+                                TempArray(TempArray.Count - 1) = TempArray(TempArray.Count - 1) & " " & GetCustomDisplayUnit(measurementtypeenum.TimeMeas, OutputData.TimeFormat)
                             End If
                         End If
                         ' A message is added only for significant imbalances. Small mismatches are
