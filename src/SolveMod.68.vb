@@ -200,6 +200,7 @@ Partial Module SolveMod
 					.RowData(ObjIndex) = MSHexSumOutput.CurrentScenarioObjIndex(ObjIndex)
 				Next 
 
+				ParamID = 0
 				For ObjIndex = 1 To NumberOfPoints
 					If ShowScenarioInColor Then
 						' Only parameter columns 1 to OutputCounter are colored; the label column
