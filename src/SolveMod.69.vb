@@ -141,6 +141,7 @@ Partial Module SolveMod
 					' between rows.
 					.RowData(C) = MSTankSumOutput.CurrentScenarioObjIndex(C)
 				Next C
+				OID = 0
 				For C = 1 To NumItems
 					If DataCombined Then
 						ScenarioColor = MSOutputScenarioColor(MSTankSumOutput.MSOutScenIndex(C))
