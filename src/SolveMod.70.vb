@@ -225,7 +225,7 @@ Partial Module SolveMod
                 ' An interior value counts only when NearRealNumbers says it is not close to the
                 ' current extreme. On a near tie, the inlet or outlet location already recorded is
                 ' kept.
-                If NearRealNumbers(MaxP, ThisFileMaxPress, 0.99999) = False Then
+                If ThisFileMaxPress > GetSpecialOutputFlags(0, True) AndAlso NearRealNumbers(MaxP, ThisFileMaxPress, 0.99999) = False Then
                     If ThisFileMaxPress > MaxP Then
                         MaxP = ThisFileMaxPress
                         MaxPipe = PipeObj(I).Number
@@ -233,7 +233,7 @@ Partial Module SolveMod
                     End If
                 End If
 
-                If NearRealNumbers(MinP, ThisFileMinPress, 0.99999) = False Then
+                If ThisFileMinPress > GetSpecialOutputFlags(0, True) AndAlso NearRealNumbers(MinP, ThisFileMinPress, 0.99999) = False Then
                     If ThisFileMinPress < MinP Then
                         MinP = ThisFileMinPress
                         MinPipe = PipeObj(I).Number
