@@ -238,6 +238,7 @@ Partial Module SolveMod
                 ' A grid with only the header row has no results, so its tab is removed.
                 If .Rows = 1 Then
                     CommonControls.RemoveTabFromTabStrip(FORMOutput.TAB_GeneralOutput, "Compressor_Fan_Summary")
+                    .ResumeLayout()
                     Exit Sub
                 End If
 
@@ -322,6 +323,7 @@ Partial Module SolveMod
                 .TopRow = 1
                 .LeftCol = 1
                 .Visible = True
+                .ResumeLayout()
             End With
         End If
 
