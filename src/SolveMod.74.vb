@@ -702,6 +702,7 @@ SkipShownParamsLoop:
             ReDim TabArray(3 * NumberOfPureFluids + 2)
             ReDim ShownParams(3 * NumberOfPureFluids + 2)
             ReDim FluidIndexStr(3 * NumberOfPureFluids + 2)
+            ReDim Units(3 * NumberOfPureFluids + 2)
             TabArray(0) = LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupGENERAL, "Jct")
             For index = 1 To OutputData.NumJctParamsUsed
                 If OutputData.DisplayOrderJct(index).ParamID = 40 Then
@@ -709,6 +710,7 @@ SkipShownParamsLoop:
                     TabArray(NumShownParams) = JctOutputParams(OutputData.DisplayOrderJct(index).ParamID).HeaderNoUnits 'without units or index string appended
                     ShownParams(NumShownParams) = OutputData.DisplayOrderJct(index).ParamID
                     FluidIndexStr(NumShownParams) = CStr(0)
+                    Units(NumShownParams) = OutputData.DisplayOrderJct(index).OutputDisplayUnits
                     'Get values for parameter for each fluid versus junction
                     ReDim JctInputString(NumItems)
                     GetJctInputVars(JctInputString, ShownParams(NumShownParams), -1, -1, 0)
@@ -787,6 +789,7 @@ SkipShownParamsLoop:
                             End If
                             ShownParams(NumShownParams) = ParamID
                             FluidIndexStr(NumShownParams) = CStr(Fluid)
+                            Units(NumShownParams) = TabUnit
                             'Get values for parameter for each fluid versus junction
                             '***************Grid code currently hardcoded to use single precision*************
                             Find_MaxMin_AbsoluteValues_In_Array(JctOutput, NumItems, MinAbs, MaxAbs)
