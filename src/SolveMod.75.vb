@@ -164,7 +164,7 @@ Partial Module SolveMod
 						DirectionStr = DirectionStr & vbTab & FormattedNumber(DP, System.Math.Abs(DP), System.Math.Abs(DP), ComponentData.OutputData.Digits)
 					End If
 
-					If ColOfFlow > 0 Then
+					If ColOfKPipe > 0 Then
 						' In output-file mode the K values come from the stored KPipe arrays,
 						' chosen by flow sign like the DP values. Otherwise they are computed from
 						' the current flow.
