@@ -279,10 +279,14 @@ Partial Module SolveMod
                                 VariableLine = VariableLine & sepChar
                                 VariableLine = VariableLine & (Format(.IDFeet(diaChangeEnum.diaSolver) * ConversionFactor, "####0.0000"))
                             Else
-                                VariableLine = VariableLine & sepChar
-                                VariableLine = VariableLine & (Format(.DuctWidthFeet(diaChangeEnum.diaSolver) * ConversionFactor, "####0.0000"))
-                                VariableLine = VariableLine & sepChar
-                                VariableLine = VariableLine & (Format(.DuctHeightFeet(diaChangeEnum.diaSolver) * ConversionFactor, "####0.0000"))
+                                If .RectWidthOptimized Then
+                                    VariableLine = VariableLine & sepChar
+                                    VariableLine = VariableLine & (Format(.DuctWidthFeet(diaChangeEnum.diaSolver) * ConversionFactor, "####0.0000"))
+                                End If
+                                If .RectHeightOptimized Then
+                                    VariableLine = VariableLine & sepChar
+                                    VariableLine = VariableLine & (Format(.DuctHeightFeet(diaChangeEnum.diaSolver) * ConversionFactor, "####0.0000"))
+                                End If
                             End If
                         End If
                     End If
