@@ -345,9 +345,10 @@ Partial Module SolveMod
                                 End If
 
                                 ' When the junction has an equation number, RSpray is multiplied
-                                ' in place by DesignFactor, and a zero result is replaced by 1.
+                                ' in place by DesignFactor on a SetAll pass only, and a zero
+                                ' result is replaced by 1.
                                 If .ValveType = 3 Then ' Spray deluge so check that a link instantaneously occurs on event
-                                    If JctObj(JI).JctEqnNumber > 0 Then
+                                    If SetAll And JctObj(JI).JctEqnNumber > 0 Then
                                         .RSpray = JctObj(JI).DesignFactor * .RSpray
                                     End If
                                     If .RSpray = 0 Then .RSpray = 1.0!
@@ -361,7 +362,7 @@ Partial Module SolveMod
                                 End If
 
                                 If .ValveType = 3 Then ' Spray deluge so check that a link instantaneously occurs on event SetAll is just one and only 1 time
-                                    If JctObj(JI).JctEqnNumber > 0 Then
+                                    If SetAll And JctObj(JI).JctEqnNumber > 0 Then
                                         .RSpray = JctObj(JI).DesignFactor * .RSpray
                                     End If
                                     If .RSpray = 0 Then .RSpray = 1.0!
@@ -371,7 +372,7 @@ Partial Module SolveMod
                                 JctConstant(JI, 0) = CSng(.LossValue(diaInput) / JctObj(JI).BaseAreaRatio ^ 2 * .LossMultiplierValue)
 
                                 If .ValveType = 3 Then ' Spray deluge so check that a link instantaneously occurs on event SetAll is just one and only 1 time
-                                    If JctObj(JI).JctEqnNumber > 0 Then
+                                    If SetAll And JctObj(JI).JctEqnNumber > 0 Then
                                         .RSpray = JctObj(JI).DesignFactor * .RSpray
                                     End If
                                     If .RSpray = 0 Then .RSpray = 1.0!
