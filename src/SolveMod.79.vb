@@ -462,9 +462,9 @@ Partial Module SolveMod
                 Dim ValveTimeZeroString As String
 
                 'This condition should never exist in a steady state run.
-                'Exit before checking the analysis type so that if the user changes the analysis type from dynamic to steady, no
+                'Skip this valve before checking the analysis type so that if the user changes the analysis type from dynamic to steady, no
                 'valve adjust flag appears. Again, this should never happen; however, unvalidated models could produce this condition.
-                If .ModelStatus = 2 Or .ModelStatus = 6 Then Exit Sub
+                If .ModelStatus = 2 Or .ModelStatus = 6 Then Continue For
 
                 Dim valveSpecifiedTimeStartIndex As Integer = -1
                 Dim valveSpecifiedTimeEndIndex As Integer = -1
@@ -512,14 +512,14 @@ Partial Module SolveMod
                             ValveTimeZeroString = specialValveOutputMaxTimeSeconds
                             ValveOpeningExceeded = specialValveOutputMax * 100
                         Else
-                            ' A negative minimum is reported as the raw fraction, not scaled to a
-                            ' percentage. It is reported only when it lies above the special flag
+                            ' A negative minimum is also reported as a percentage.
+                            ' It is reported only when it lies above the special flag
                             ' value.
                             If specialValveOutputMin < 0 And specialValveOutputMin > GetSpecialOutputFlags(0, True) Then
                                 'The second condition adds a significant number of false error messages.
                                 valveWithinFlowRange = False
                                 ValveTimeZeroString = specialValveOutputMinTimeSeconds
-                                ValveOpeningExceeded = specialValveOutputMin
+                                ValveOpeningExceeded = specialValveOutputMin * 100
                             End If
                         End If
 
