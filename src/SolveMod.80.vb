@@ -387,7 +387,7 @@ Partial Module SolveMod
 
             For JctIndex = 1 To TotalComps
                 With JctObj(System.Math.Abs(Comp(JctIndex)))
-                    .SolutionStatus = GetSpecCondAndStatus(objtypeValveSummary, JctIndex, objparamJctSolutionStatus, CurrTimeHours)
+                    .SolutionStatus = GetSpecCondAndStatus(objtypeValveSummary, WorkingJctRows(JctIndex), objparamJctSolutionStatus, CurrTimeHours)
                 End With
             Next JctIndex
 
