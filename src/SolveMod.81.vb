@@ -139,7 +139,7 @@ Partial Module SolveMod
             For n As Integer = 1 To NumPumps
                 ' Status must be set before the values are read, because the "No Solution" check
                 ' below reads JctObj.SolutionStatus for this time step.
-                JctObj(Math.Abs(Jstart(n))).SolutionStatus = GetSpecCondAndStatus(objtypesEnum.objtypePumpSummary, n, 60, ttime)
+                JctObj(Math.Abs(Jstart(n))).SolutionStatus = GetSpecCondAndStatus(objtypesEnum.objtypePumpSummary, SumColumn(n), 60, ttime)
             Next n
 
             For i As Integer = 1 To paramIndex
