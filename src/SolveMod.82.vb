@@ -97,7 +97,7 @@ Partial Module SolveMod
 			For CondIndex = 1 To NumHexOK
 				' Status must be set before the parameter loop, because the numeric branch reads
 				' it to choose "No Solution".
-				GlobalDeclarations.JctObj(System.Math.Abs(HexNum(CondIndex))).SolutionStatus = GetSpecCondAndStatus(ComponentData.objtypesEnum.objtypeHexSummary, CondIndex, 60, k)
+				GlobalDeclarations.JctObj(System.Math.Abs(HexNum(CondIndex))).SolutionStatus = GetSpecCondAndStatus(ComponentData.objtypesEnum.objtypeHexSummary, HexRawIndex(CondIndex), 60, k)
 			Next CondIndex
 			For OutputCol = 1 To TotalParamCount
 				If (ComponentData.HexTransSumOutputParams(ParamCodes(OutputCol)).TextOnlyOutput) Then
