@@ -285,7 +285,7 @@ Partial Module SolveMod
                 .Col = -1
                 .TopRow = 1
                 .LeftCol = 1
-                .Visible = False
+                .Visible = True
             End If
 
         End With
