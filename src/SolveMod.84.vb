@@ -318,6 +318,7 @@ Partial Module SolveMod
                 If TeeArrangementInvalid_Form.DialogResult = DialogResult.Cancel Then
                     CancelFlag = True
                 End If
+                TeeArrangementInvalid_Form.Dispose()
             End If
         End If
     End Sub
