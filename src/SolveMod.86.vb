@@ -346,11 +346,11 @@ Partial Module SolveMod
                             With .JSpray
                                 If .LossType = 0 Then
                                     SprayHoleArea = .CdASolver
+                                    ' JctConstant holds the total hole area, the per-hole value
+                                    ' times the hole count. For example, 0.01 × 20 holes = 0.2.
+                                    SprayHoleArea *= .SpargerHolesSolver
+                                    JctConstant(Jct, 0) = SprayHoleArea
                                 End If
-                                ' JctConstant holds the total hole area, the per-hole value times
-                                ' the hole count. For example, 0.01 × 20 holes = 0.2.
-                                SprayHoleArea *= .SpargerHolesSolver
-                                JctConstant(Jct, 0) = SprayHoleArea
                             End With
                             ' Raising this flag makes UpdateSprayJcts run after the rebuild, even
                             ' when FromUnArchive is set.
