@@ -85,6 +85,7 @@ Partial Module SolveMod
                 'No data
                 .Height = 15
                 .Enabled = False
+                If Not setupoutput Then .Redraw = C1.Win.C1FlexGrid.Classic.RedrawSettings.flexRDDirect
                 Exit Sub
             End If
 
