@@ -88,6 +88,7 @@ Partial Module SolveMod
             ' With no applied goals only the header remains. GoalStrings stays empty and the fill
             ' loops do not run.
             If NumRows = 1 Then
+                .Cols = GridRank
                 .Height = 15
                 .Enabled = False
             Else
