@@ -207,7 +207,7 @@ Partial Module SolveMod
                         .HexInletTemp = .SecondInletTempSolver  'Set the inlet temp
                     End If
                     'If modeling by Re correlation, adjust U coefficient, set hex inlet temp and hex cSecond.
-                    If (.OverallUCalculationMode = HeatExchanger.OverallUMode.Estimated) Then 'Estimated U calculation mode
+                    If (.OverallUCalculationMode = HeatExchanger.OverallUMode.Estimated AndAlso .LinkThermalToHexIndex > 0 AndAlso JctObj(.LinkThermalToHexIndex).SpecialCondition = 0) Then 'Estimated U calculation mode
                         With JctObj(.LinkThermalToHexIndex).JHeatExch
                             bh = .ConvectionCoeff_RefSolver
                             ReMaster = .ReynoldsNumber_Ref
