@@ -464,7 +464,7 @@ Partial Module SolveMod
                                 If ThisPipeIndex = 0 Then
                                     RefPresListLength = RefPresListLength + 1
                                     ReDim Preserve RefPipeList(RefPresListLength)
-                                    RefPipeList(RefPresListLength) = Iso_PI
+                                    RefPipeList(RefPresListLength) = RefPipeIndex
                                 End If
                             End If
                             ' The solved adjacent junction becomes the run's reference. Its
@@ -566,6 +566,7 @@ Partial Module SolveMod
                 .ShowDataWithArray(0, 0, DataText, RefPresListLength + HeaderOffset + FooterOffset, True, True)
             End With
             InfoForm.ShowDialog()
+            InfoForm.Dispose()
             ' Set only after the dialog is closed, because ShowDialog blocks until then.
             SolverError = SolverErrorEnum.DUPLICATE_REF_PRESSURES
         End If
