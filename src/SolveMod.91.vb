@@ -114,8 +114,8 @@ Partial Module SolveMod
                   PSet = JctObj(JctIndex).OutputPressureStag
 
                 Else
-                  'pipe is approaching junction at ToIndex (and outflow is at FromIndex)
-                  JctObj(JctIndex).OutputPressureStag = PipeObj(PipeIndex).OutputPressureStag(ToIndex) - _
+                  'pipe meets junction at FromIndex
+                  JctObj(JctIndex).OutputPressureStag = PipeObj(PipeIndex).OutputPressureStag(FromIndex) + _
                                   HToP(PipeIndex, G, True, False) * (JctObj(JctIndex).PipeElevationFeet(PipeObj(PipeIndex).Number) - JctObj(JctIndex).JctElevation(ptObj.ptref_Up))
                   PSet = JctObj(JctIndex).OutputPressureStag
                 End If
