@@ -374,6 +374,7 @@ Partial Friend Module SolveMod
             End If
             SolverError = SolverErrorEnum.DATA_CONSISTENCY_ERROR
         End If
+        InfoForm.Dispose()
 
     End Sub
 
@@ -430,7 +431,7 @@ Partial Friend Module SolveMod
 
         Dim Density As Single
         Dim OutParam As GlobalDeclarations.PipeOutputParameters
-        Dim TransFileIndex As Integer
+        Dim TransFileIndex As Integer = -1
         Dim PipeIndexInFile As Integer
 
         ' Both Index > 0 and Index < -1 read the current scenario's file. Only Index = -1 goes
@@ -459,10 +460,10 @@ Partial Friend Module SolveMod
             TransFileIndex = GetCurrentScenarioTransOutFileIndex()
         End If
 
-        ' A 0 index means there is no transient file to read. This happens for cost reports and
+        ' A negative index means there is no transient file to read. This happens for cost reports and
         ' design alerts, which never set an index. Returning 1 leaves the displayed value
         ' unconverted rather than scaling it by a missing density.
-        If TransFileIndex = 0 Then Return 1
+        If TransFileIndex < 0 Then Return 1
 
         If Index > 0 Then
             ' Location 1 is used for every lookup here, to pick the junction's inlet pipe.
