@@ -86,8 +86,8 @@ Partial Module SolveMod
                             ' pressures.
                             JctP = (JctObj(JunctionIndex).OutputPressureStatic + JctObj(JunctionIndex).OutputPressureStag) / 2D 'Average pressure
                         End With
-                        AveJctP = AveJctP + JctP
                         If JctObj(JunctionIndex).JTank.IsReferencePressure Then
+                            AveJctP = AveJctP + JctP
                             NumKnownJcts_T = NumKnownJcts_T + 1
                         End If
 
@@ -156,7 +156,11 @@ Partial Module SolveMod
             ' SetNEQNS. Otherwise it jumps to the handler with no active error, so Err.Number
             ' is 0, SolverError becomes GENERAL_ERROR and the message box is shown.
             If MaxJctIndex > NEQNS Then
-                AveJctP = AveJctP / NumKnownJcts_T
+                If NumKnownJcts_T > 0 Then
+                    AveJctP = AveJctP / NumKnownJcts_T
+                Else
+                    AveJctP = CSng(JctObj(1).OutputPressureStag)
+                End If
             Else
                 GoTo ErrorEncountered
             End If
