@@ -1032,6 +1032,7 @@ Module Solver3
 
             End If
         End If
+        StrayForm.Dispose()
     End Function
 
     ''' <summary>
@@ -1266,9 +1267,9 @@ Module Solver3
                 ' The branch picks the formula by which stream has the larger capacity rate. The
                 ' first form applies when the larger-rate stream is the unmixed one.
                 If CSystem = CMax Then
-                    CalcHexEffectiveness = CSng(1 / CR * (1 - Math.Exp(-CR * (1 - Math.Exp(-NTU)))))
-                Else
                     CalcHexEffectiveness = CSng(1 - Math.Exp(-1 / CR * (1 - Math.Exp(-CR * NTU))))
+                Else
+                    CalcHexEffectiveness = CSng(1 / CR * (1 - Math.Exp(-CR * (1 - Math.Exp(-NTU)))))
                 End If
 
 
@@ -1277,9 +1278,9 @@ Module Solver3
                 If CSecond = CMax Then
                     ' Same two forms as type 4, with the roles of the system and second streams
                     ' swapped.
-                    CalcHexEffectiveness = CSng(1 / CR * (1 - Math.Exp(-CR * (1 - Math.Exp(-NTU)))))
-                Else
                     CalcHexEffectiveness = CSng(1 - Math.Exp(-1 / CR * (1 - Math.Exp(-CR * NTU))))
+                Else
+                    CalcHexEffectiveness = CSng(1 / CR * (1 - Math.Exp(-CR * (1 - Math.Exp(-NTU)))))
                 End If
 
             Case 6 'SHELL AND TUBE, ONE SHELL PASS
@@ -1424,9 +1425,9 @@ Module Solver3
 
                             'GET PIPE DATA
                             If ColumnIndex = 1 Then
-                                GetPipeOutputVarsTimeRange(DataArray, 8, PreferredUnit, PipeIndex, False, True, -1, -1)
+                                GetPipeOutputVarsTimeRange(DataArray, 8, "", PipeIndex, False, True, -1, -1)
                             Else
-                                GetPipeOutputVarsTimeRange(DataArray, 9, PreferredUnit, PipeIndex, True, False, -1, -1)
+                                GetPipeOutputVarsTimeRange(DataArray, 9, "", PipeIndex, True, False, -1, -1)
                             End If
 
                             GetMaxMin2D(DataArray, ComponentData.objtypesEnum.objtypePipe, PipeIndex, MinNum, MaxNum, MinText, MaxText, -1, -1)
@@ -1631,6 +1632,7 @@ Module Solver3
                     .ShowDataWithArray(0, 0, MsgText, NotFoundCount, True, True)
                 End With
                 GenInfoForm.ShowDialog()
+                GenInfoForm.Dispose()
                 If ShowGlobalForm Then
                     FormGlobalMesssage.Visible = True
                     FormGlobalMesssage.Refresh()
