@@ -156,7 +156,7 @@ Class SolverLegObject
                 ' for that case. Otherwise 0 means the far end has no junction.
                 If Not StartingJctMissing And (NumJcts = NumPipes + 1) Then
                     LastJctIndex = mvarJcts(NumJcts - 1).Item2
-                ElseIf NumJcts = NumPipes Then
+                ElseIf StartingJctMissing And NumJcts = NumPipes Then
                     LastJctIndex = mvarJcts(NumJcts - 1).Item2
                 Else
                     LastJctIndex = 0
@@ -273,7 +273,7 @@ Class SolverLegObject
         Dim i As Integer
         For i = 0 To NumPipes - 1
             Debug.Write("P" & ToSTR(i + 1) & ":" & vbTab & "Idx=" & ToSTR(mvarPipes(i).Item2) & "  Tag=" & ToSTR(mvarPipes(i).Item1) & "  -->  ")
-            If i <= NumJcts - 1 Or (StartingJctMissing And i <= NumJcts) Then
+            If i <= NumJcts - 1 Or (StartingJctMissing And i < NumJcts) Then
                 Debug.Print("J" & ToSTR(i) & ":" & vbTab & "Idx=" & ToSTR(mvarJcts(i).Item2) & "  Tag=" & ToSTR(mvarJcts(i).Item1))
             Else
                 Debug.Print(" ")
