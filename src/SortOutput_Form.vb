@@ -249,6 +249,7 @@ Friend Class SortOutput_Form
             ' were.
             System.Windows.Forms.Application.DoEvents()
             If CancelFORM.DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+                .Visible = True
                 CancelFORM.Close()
                 Call BTN_Close_Click(BTN_Close, New System.EventArgs()) ' Cancel button clicked, close without sorting
                 Exit Sub
@@ -270,6 +271,7 @@ Friend Class SortOutput_Form
 
             System.Windows.Forms.Application.DoEvents()
             If CancelFORM.DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+                .Visible = True
                 CancelFORM.Close()
                 Call BTN_Close_Click(BTN_Close, New System.EventArgs()) ' Cancel button clicked, close without sorting
                 Exit Sub
