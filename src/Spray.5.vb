@@ -35,6 +35,8 @@ Partial Friend Class Spray
                     End If
                 ElseIf Me.LossType = 1 Then
                     ClipSB.Append(vbTab & "Fire Sprinkler")
+                ElseIf Me.LossType = 2 Then
+                    ClipSB.Append(vbTab)
                 ElseIf Me.LossType = 3 Then
                     ClipSB.Append(vbTab & "Resistance Curve")
                 End If
@@ -249,6 +251,10 @@ Partial Friend Class Spray
                             ClipSB.Append(vbTab & "None")
                         Case 1
                             ClipSB.Append(vbTab & "Ignore Transient")
+                        Case 2
+                            ClipSB.Append(vbTab & "Infinite Pipe")
+                        Case -1
+                            ClipSB.Append(vbTab & "N/A")
                     End Select
                 End If
 
