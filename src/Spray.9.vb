@@ -354,7 +354,7 @@ Partial Friend Class Spray
     Public Sub ReorderPipeValues(ByRef OrigPipeTags() As Integer, ByVal NumOldPipes As Integer)
         Dim j As Integer, i As Integer
         Dim OrigK_In() As Single, OrigK_Out() As Single, OrigElevD() As Single
-        If Not EXE_Mode Then
+        If EXE_Mode Then
             On Error Resume Next
         End If
 
