@@ -210,9 +210,7 @@ Partial Friend Class Spray
                         'get a chance to set it when not blank(new units)
                         If LossTypeChanged Then FlowAreaUnits = "None"
                         If LossTypeChanged Then
-                            If GEGrid.RowData(RowCtr) = jctspraylistItems.jctspraySprinkler Then
-                                SpargerHoles = TypeDataTemp.SpargerHoles
-                            End If
+                            SpargerHoles = TypeDataTemp.SpargerHoles
                         End If
                         CurveFitType = TypeDataTemp.CurveFitType
                         NumCurveFitConsts = TypeDataTemp.NumCurveFitConsts
