@@ -55,6 +55,7 @@ Partial Class Spray_Form
                 .Cell(CellPropertySettings.flexcpBackColor, 1, 1, 1, .Cols - 1) = Color.White
                 .TextMatrix(1, 1) = ""
                 .TextMatrix(1, 2) = ""
+                .TextMatrix(1, 3) = ""
             Else
                 .Cell(CellPropertySettings.flexcpBackColor, 1, 1, 1, .Cols - 1) = SystemColors.Control
                 .TextMatrix(1, 1) = "0"
