@@ -146,9 +146,9 @@ Partial Friend Class Start_Form
                 Directory.CreateDirectory(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData + "\Logs")
             End If
             My.Application.Log.DefaultFileLogWriter.CustomLocation = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData + "\Logs"
-            ' Each launch gets its own error log name, stamped to the second. "hh" is a 12-hour
-            ' clock with no AM/PM marker.
-            My.Application.Log.DefaultFileLogWriter.BaseFileName = My.Application.Info.ProductName.Replace("AFT ", "") + "Error." + Format(Now, "yyyy.MM.dd_hh.mm.ss")
+            ' Each launch gets its own error log name, stamped to the second. "HH" is a 24-hour
+            ' clock.
+            My.Application.Log.DefaultFileLogWriter.BaseFileName = My.Application.Info.ProductName.Replace("AFT ", "") + "Error." + Format(Now, "yyyy.MM.dd_HH.mm.ss")
 
             'THIS SETS THE VERSION INFORMATION
             If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Calling SetVersionInfo")
@@ -588,6 +588,7 @@ Partial Friend Class Start_Form
                 My.Application.DoEvents()
 
                 Application.Exit()
+                Exit Sub
             End If
 
             If GeneralPref.ShowStartUpWindow And strTemp.Length = 0 Then
@@ -654,7 +655,6 @@ Partial Friend Class Start_Form
                                     SetUpCustomFluidData(SuiForm.FastTrackOptions.WorkingFluidName, tempFluid, 0, intErr)
                                     If intErr = 0 Then DefinedFluid = True
                                 End If
-                                DefinedFluid = True
                             ElseIf .FastTrackOptions.WorkingFluidOption = 2 Then 'This is Use Recently Defined Fluid Property Values
                                 intRecFluidIndex = CInteger(.FastTrackOptions.WorkingFluidIndex)
                                 ' Recent fluids are used only when the chosen index does not
@@ -728,8 +728,9 @@ Partial Friend Class Start_Form
             ShowMessage(ex, Me)
         End Try
 
-        ' This sits after the Try, so re-enabling happens whether startup finished or threw.
-        FORMMDI.SetAppEnabled(True)
+        ' This sits after the Try, so re-enabling happens whether startup finished or threw,
+        ' provided the main window was created.
+        If FORMMDI IsNot Nothing Then FORMMDI.SetAppEnabled(True)
     End Sub
 
     Private Sub SetInitialFileNames()
