@@ -77,7 +77,7 @@ Partial Friend Class StartupControl_Form
                 ' to "no fluid" instead of indexing the list.
                 If iField > 0 Then
                     .WorkingFluidDB = RecentFluidList(iField).FluidDBType
-                    .WorkingFluidName = CMB_RecentFluids.SelectedIndex.ToString
+                    .WorkingFluidName = CMB_RecentFluids.Text
                     .WorkingFluidIndex = iField
                 Else
                     .WorkingFluidOption = 0
@@ -237,10 +237,12 @@ Partial Friend Class StartupControl_Form
     Private Sub StartupControl_KeyDown(ByVal sender As Object, _
         ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
-        ' Both Enter and Escape run the same path as the Build Model button, so Escape also
-        ' returns OK with a fast-track model.
-        If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Escape) Then
+        ' Enter runs the same path as the Build Model button. Escape runs the Go To Workspace
+        ' path and returns Cancel.
+        If e.KeyCode = Keys.Enter Then
             Me.BTN_BuildModel.PerformClick()
+        ElseIf e.KeyCode = Keys.Escape Then
+            Me.BTN_GoToWorkspace.PerformClick()
         End If
 
     End Sub
