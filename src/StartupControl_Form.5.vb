@@ -135,12 +135,13 @@ Partial Friend Class StartupControl_Form
     ''' Notifications as Nothing, which the completion handler reports as UpdateFailed.
     ''' </summary>
     Private Sub NotificationsBackgroundWorker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+        Dim client As QuaneVanClient = Nothing
         Try
             Dim endPointIdentity As EndpointIdentity = EndpointIdentity.CreateSpnIdentity("host/QuaneVan")
             Dim uri As New Uri("http://licenseweb.vendor.example/service.svc")
             Dim basic As New BasicHttpBinding()
             Dim endPointAddress As New EndpointAddress(uri, endPointIdentity, New AddressHeader() {})
-            Dim client As New QuaneVanClient(basic, endPointAddress)
+            client = New QuaneVanClient(basic, endPointAddress)
 
             ' The application number selects which product's release information the service
             ' returns.
@@ -149,6 +150,7 @@ Partial Friend Class StartupControl_Form
             client.Close()
         Catch ex As Exception
             Notifications = Nothing
+            If client IsNot Nothing Then client.Abort()
         End Try
     End Sub
 
