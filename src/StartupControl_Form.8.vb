@@ -247,8 +247,8 @@ Partial Class StartupControl_Form
             If CHK_ShowGrid.Checked <> WorkspacePref.ShowGrid Then
                 Kchangwaxpoly = -1
             End If
-            If LST_DefaultMaterial.RENVEVIAListSelectedValue = -1 And ParameterData.DefaultMaterial = "(User Specified)" Then
-                Kchangwaxpoly = -1
+            If LST_DefaultMaterial.RENVEVIAListSelectedValue = -1 Then
+                If ParameterData.DefaultMaterial <> "(User Specified)" Then Kchangwaxpoly = -1
             ElseIf ParameterData.DefaultMaterial <> LST_DefaultMaterial.RENVEVIAListSelectedNameText Then
                 Kchangwaxpoly = -1
             End If
@@ -446,7 +446,7 @@ Partial Class StartupControl_Form
     ''' gives 41.
     ''' </summary>
     Private Sub TVW_Units_DrawNode(sender As System.Object, e As System.Windows.Forms.DrawTreeNodeEventArgs) Handles TVW_SampleUnits.DrawNode
-        Dim BoldFont As New System.Drawing.Font(TVW_SampleUnits.Font.FontFamily.Name, TVW_SampleUnits.Font.Size, FontStyle.Bold)
+        Using BoldFont As New System.Drawing.Font(TVW_SampleUnits.Font.FontFamily.Name, TVW_SampleUnits.Font.Size, FontStyle.Bold)
         e.Graphics.FillRectangle(Brushes.White, e.Bounds)
         If e.Node.Level = 0 Then
             Dim GroupText As String = e.Node.Text
@@ -456,6 +456,7 @@ Partial Class StartupControl_Form
             XValue = ((TVW_SampleUnits.Indent * e.Node.Level) + 22)
             e.Graphics.DrawString(e.Node.Text, TVW_SampleUnits.Font, Brushes.Black, XValue, e.Node.Bounds.Top + 1)
         End If
+        End Using
     End Sub
 
 End Class
