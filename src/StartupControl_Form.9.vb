@@ -129,6 +129,11 @@ Partial Friend Class StartupControl_Form
         Else
             CHK_UnitsSlurry.Checked = False
         End If
+        If ParameterData.UnitIndustries.Contains(unittypeEnum.unittypeCompressedAir) Then
+            CHK_UnitCompressedAir.Checked = True
+        Else
+            CHK_UnitCompressedAir.Checked = False
+        End If
 
         'Default option for sample unit is OFF
         BTN_ShowSampleUnit.Checked = False
@@ -640,6 +645,7 @@ Partial Friend Class StartupControl_Form
         ' Cancelling or closing the dialog is treated like "go back".
         If DR <> Windows.Forms.DialogResult.OK Then
             CheckForOutputControlUnitChange = -1
+            Form.Dispose()
             Exit Function
         End If
 
@@ -653,8 +659,10 @@ Partial Friend Class StartupControl_Form
                 CheckForOutputControlUnitChange = -1
             Case 2
                 'Discard my unit preference changes and use my previously configured units
+                Form.Dispose()
                 Return -2
         End Select
+        Form.Dispose()
 
     End Function
 
