@@ -13,7 +13,9 @@ Friend Class TSRenderer
             ' Item graphics use item-relative coordinates, so this rectangle covers the whole
             ' button.
             Dim rect As Rectangle = New Rectangle(Point.Empty, e.Item.Size)
-            e.Graphics.FillRectangle(New SolidBrush(item.BackColor), rect)
+            Using brush As New SolidBrush(item.BackColor)
+                e.Graphics.FillRectangle(brush, rect)
+            End Using
         Else
             MyBase.OnRenderButtonBackground(e)
         End If
