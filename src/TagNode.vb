@@ -111,8 +111,10 @@ Friend Class TagNode
         ' deleted there without first being a member.
         If Found = False Then
             Dim sPath As String = String.Concat("*!", ScenarioPathName)
-            AddScenario(sPath)
-            mvarNumDeleted += 1
+            If mvarScenarioList.Contains(sPath) = False Then
+                AddScenario(sPath)
+                mvarNumDeleted += 1
+            End If
         End If
     End Sub
     Friend Sub UnmarkTagDeletion(ByRef ScenarioPathName As String)
