@@ -59,11 +59,11 @@ Friend Class TagRegistry
     ''' </summary>
     Private mvarTagIndexMap(100000) As Integer
     ''' <summary>
-    ''' Clears tags 1 to 99999 only. Slots 0 and 100000 keep whatever they held.
+    ''' Clears tags 1 to 100000. Slot 0 keeps whatever it held.
     ''' </summary>
     Friend Sub ClearTagIndexMap()
         Dim n As Integer
-        For n = 1 To 99999
+        For n = 1 To 100000
             mvarTagIndexMap(n) = 0
         Next
     End Sub
