@@ -268,6 +268,7 @@ Partial Class Tank
         Dim TempInt As Integer
         If EXE_Mode Then On Error Resume Next
         Dim checkvalue As Single
+        Dim OldUnits As String
         returnval = ChangeObjErrorEnum.chngerrNone
         Select Case PrameterID
             Case ChangeParamsEnum.prmPipeOptLevel
@@ -289,6 +290,7 @@ Partial Class Tank
                 End If
                 ChangeJctSpecificParams = returnval
             Case ChangeParamsEnum.prmJctTankSurfPres
+                OldUnits = SurfacePressureUnits
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If UnitsExist(SurfacePressureUnits) = False Then _
                         SurfacePressureUnits = SolverUnits(VariableEnum.Pressure)
@@ -316,9 +318,11 @@ Partial Class Tank
                         End If
                     End If
                 End If
+                If returnval <> ChangeObjErrorEnum.chngerrNone Then SurfacePressureUnits = OldUnits
                 ChangeJctSpecificParams = returnval
             Case ChangeParamsEnum.prmJctTankTemp
                 ' Temperature can be changed only while heat transfer is modeled.
+                OldUnits = TemperatureUnits
                 If IsHeatTransferModeled() Then
                     If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                         If UnitsExist(TemperatureUnits) = False Then _
@@ -346,8 +350,10 @@ Partial Class Tank
                 Else
                     returnval = ChangeObjErrorEnum.chngerrParamConflict
                 End If
+                If returnval <> ChangeObjErrorEnum.chngerrNone Then TemperatureUnits = OldUnits
                 ChangeJctSpecificParams = returnval
             Case ChangeParamsEnum.prmJctTankLiqSurfElev
+                OldUnits = LiquidElevationUnits
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If UnitsExist(LiquidElevationUnits) = False Then _
                         LiquidElevationUnits = SolverUnits(VariableEnum.Length)
@@ -365,6 +371,7 @@ Partial Class Tank
                         returnval = ChangeObjErrorEnum.chngerrParamValueInvalid
                     End If
                 End If
+                If returnval <> ChangeObjErrorEnum.chngerrNone Then LiquidElevationUnits = OldUnits
                 ChangeJctSpecificParams = returnval
             Case ChangeParamsEnum.prmJctTankLiqSurfType
                 ' The surface type applies only to XTS transient analysis with a nonzero TankType;
@@ -388,6 +395,7 @@ Partial Class Tank
                 End If
                 ChangeJctSpecificParams = returnval
             Case ChangeParamsEnum.prmJctTankBottomElev
+                OldUnits = TankElevationBottomUnits
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If UnitsExist(TankElevationBottomUnits) = False Then _
                         TankElevationBottomUnits = SolverUnits(VariableEnum.Length)
@@ -414,8 +422,10 @@ Partial Class Tank
                 Else
                     returnval = ChangeObjErrorEnum.chngerrParamConflict
                 End If
+                If returnval <> ChangeObjErrorEnum.chngerrNone Then TankElevationBottomUnits = OldUnits
                 ChangeJctSpecificParams = returnval
             Case ChangeParamsEnum.prmJctTankArea
+                OldUnits = TankAreaUnits
                 If NewUnitsParam Is Nothing Or NewUnitsParam = "None" Then
                     If UnitsExist(TankAreaUnits) = False Then _
                         TankAreaUnits = SolverUnits(VariableEnum.Area)
@@ -439,6 +449,7 @@ Partial Class Tank
                 Else
                     returnval = ChangeObjErrorEnum.chngerrParamConflict
                 End If
+                If returnval <> ChangeObjErrorEnum.chngerrNone Then TankAreaUnits = OldUnits
                 ChangeJctSpecificParams = returnval
             Case Else
                 ChangeJctSpecificParams = ChangeObjErrorEnum.chngerrInvalidParamID
