@@ -105,6 +105,33 @@ Public Class ScenarioTests
         Assert.That(ScenarioMgr.Scenario(1).FullPath, [Is].EqualTo(BasePath))
     End Sub
 
+    ' Deleting all the children of the workspace scenario in the scenario manager keeps that
+    ' scenario loaded: only its children are gone.
+    <Test>
+    Public Sub DeletingTheChildrenOfTheWorkspaceScenarioKeepsItLoaded()
+        PipeEditTests.BuildOnePipeModel()
+        InScenarioManager(Sub(M)
+                              M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0)
+                              AnswerNested(Sub() M.BTN_NewScenario.PerformClick())
+                              M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0).Nodes(0)
+                              AnswerNested(Sub() M.BTN_NewScenario.PerformClick())
+                              M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0).Nodes(0)
+                              M.BTN_SwitchToScenario.PerformClick()
+                          End Sub, "child and grandchild made, child loaded")
+        Dim Log = RunWithDialogs(Sub() FORMMDI.tb_View_ScenarioManager.PerformClick(),
+            Function(F)
+                Dim M = TryCast(F, ScenarioMgr_Form)
+                If M Is Nothing Then Return False
+                M.TVW_Scenarios.SelectedNode = M.TVW_Scenarios.Nodes(0).Nodes(0)
+                AnswerNested(Sub() GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(M.cmOtherActions, {New ToolStripItemClickedEventArgs(M.mDeleteAllChildren)}))
+                M.BTN_Close.PerformClick()
+                Return True
+            End Function, DialogResult.Yes)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(ScenarioMgr.NumScenarios, [Is].EqualTo(2))
+        Assert.That(ScenarioMgr.CurrentPathName, [Does].EndWith("Child"))
+    End Sub
+
     ' Renaming a scenario in the scenario manager (its menu's Rename) to the name it has is refused and changes
     ' nothing: the saved model stays saved, its output kept.
     <Test>
