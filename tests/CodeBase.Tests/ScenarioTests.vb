@@ -132,6 +132,18 @@ Public Class ScenarioTests
         Assert.That(ScenarioMgr.CurrentPathName, [Does].EndWith("Child"))
     End Sub
 
+    ' A double-click on empty space in the main window's scenario tree, whose first click left no
+    ' node selected, loads nothing and fails in nothing.
+    <Test>
+    Public Sub DoubleClickOnEmptyScenarioTreeLoadsNothing()
+        StartBehindLicenceCheck()
+        Dim Tree As TreeView = FORMMDI.ScenarioMgrControl1.TVW_Scenarios
+        Tree.SelectedNode = Nothing
+        Dim Log = RunWithDialogs(Sub() GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)}))
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(ScenarioMgr.CurrentPathName, [Is].EqualTo(ScenarioMgr.Scenario(1).FullPath))
+    End Sub
+
     ' Renaming a scenario in the scenario manager (its menu's Rename) to the name it has is refused and changes
     ' nothing: the saved model stays saved, its output kept.
     <Test>
