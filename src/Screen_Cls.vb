@@ -1656,6 +1656,10 @@ Friend Class Screen_Cls
                             ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
                         Case 1
                             ClipSB.Append(vbTab & "Downstream Pipe" & vbTab)
+                        Case 4
+                            ClipSB.Append(vbTab & "Upstream Pipe Reduced" & vbTab)
+                        Case 5
+                            ClipSB.Append(vbTab & "Downstream Pipe Reduced" & vbTab)
                     End Select
 
                 Case jctscreenlistItems.jctscreenlistOptFlag
