@@ -196,6 +196,27 @@ Public Class NumbersSeenByUseTests
         Assert.That(Log.Messages, [Is].Empty)
     End Sub
 
+    ' Issue 74 (Screen_Cls.vb): Base Area chosen for the Model Data screen table; a screen whose
+    ' base area is the upstream pipe's reduced area shows that under Base Area.
+    <Test>
+    Public Sub ModelDataShowsAScreensReducedBaseArea()
+        Dim Api = NewAirModel()
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.SCREEN_LOSS, 1, 100, 200), [Is].Empty)
+        JctObj(JctIndexFromTag(1)).JScreen.BaseAreaType = 4
+        Const BaseAreaParam As Integer = 110 ' Screen_Cls.jctscreenlistItems.jctscreenlistBaseArea
+        AllJctTypeObj.JScreen.SetJctTypeMDParam(BaseAreaParam, True)
+        Try
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_Window_ModelData.PerformClick())
+            Assert.That(Log.Failure, [Is].Null)
+            Dim Grid = FORMInput.GRDLST_JunctionInput(JunctionTypeEnum.SCREEN_LOSS)
+            Dim Col = Enumerable.Range(0, Grid.Cols).First(Function(C) CStr(Grid.TextMatrix(0, C)) = "Base Area")
+            Assert.That(CStr(Grid.TextMatrix(1, Col)).Trim, [Is].EqualTo("Upstream Pipe Reduced"))
+        Finally
+            AllJctTypeObj.JScreen.SetJctTypeMDParam(BaseAreaParam, False)
+            FORMMDI.tb_Window_Workspace.PerformClick()
+        End Try
+    End Sub
+
 End Class
 
 ''' <summary>Graph Results' profile of the run's first pipes, as SteadyRunTests draws it.</summary>
