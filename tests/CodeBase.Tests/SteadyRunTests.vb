@@ -451,4 +451,15 @@ Public Class SteadyRunTests
         Assert.That(Profile.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Max(Function(P) P.NumericalArgument), [Is].EqualTo(1500).Within(0.1).Percent)
     End Sub
 
+    ' Issue 74 (SolutionProgress_Form.vb): Pause in the progress window (or the API's pause) offers
+    ' View Output, Workspace and Graphs, to look at the results so far.
+    <Test>
+    Public Sub PauseOffersTheResultsSoFar()
+        StartBehindLicenceCheck()
+        Using Progress As New SolutionProgress_Form
+            Progress.APIPause()
+            Assert.That({Progress.BTN_ViewOutput.Enabled, Progress.BTN_ViewWorkspace.Enabled, Progress.BTN_ViewGraphs.Enabled}, Has.All.True)
+        End Using
+    End Sub
+
 End Class
