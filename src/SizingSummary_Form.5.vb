@@ -382,9 +382,8 @@ Partial Friend Class SizingSummary_Form
                             For J = 1 To .NumConstraints
                                 ConstraintSetIndex = PumpConstraints.GetConstraintSetIndex(.ConstraintName(J))
                                 Text = PumpSetKey & ToSTR(ConstraintSetIndex)
-                                ' Pump and control valve nodes carry the display position Index,
-                                ' while pipe nodes carry the array index.
-                                Dim NodePump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, Index, True)
+                                ' Junction nodes carry the array index, as pipe nodes do.
+                                Dim NodePump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, JctIndex, True)
                                 NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 6, Nothing)
                                 NewNode.Tag = NodePump
                             Next J
@@ -417,7 +416,7 @@ Partial Friend Class SizingSummary_Form
                                 ConstraintSetIndex = CVConstraints.GetConstraintSetIndex(.ConstraintName(J))
                                 Text = CVSetKey & ToSTR(ConstraintSetIndex)
                                 'Add the control valve
-                                Dim NodeControlValve = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, Index, True)
+                                Dim NodeControlValve = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, JctIndex, True)
                                 NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(JctIndex),
                                                                   JctObj(JctIndex).NumberAndName(True, 1, False), 7, Nothing)
                                 NewNode.Tag = NodeControlValve
@@ -451,7 +450,7 @@ Partial Friend Class SizingSummary_Form
                             For J = 1 To .NumConstraints
                                 ConstraintSetIndex = JctConstraints.GetConstraintSetIndex(.ConstraintName(J))
                                 Text = JctSetKey & ToSTR(ConstraintSetIndex)
-                                Dim nodeGeneralJct = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, Index, True)
+                                Dim nodeGeneralJct = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, JctIndex, True)
                                 NewNode = CommonControls.AddNodeToTreeView(TVW_Constraints, Text, Text & ToSTR(JctIndex),
                                                               JctObj(JctIndex).NumberAndName(True, 1, False), 8, Nothing)
                                 NewNode.Tag = nodeGeneralJct
