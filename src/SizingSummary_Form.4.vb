@@ -47,26 +47,25 @@ Partial Friend Class SizingSummary_Form
                     ' other value puts it under "Include in Cost if Size Changes".
                     If PipeObj(idx).ZeroCostIfOptIsInitial = 0 Then
                         Dim n As System.Windows.Forms.TreeNode = AutoSizeAlwaysInclude.Nodes.Add(PipeObj(idx).NumberAndName)
-                        ' The tag holds the loop position pindex, not the PipeObj index idx.
-                        ' Turning it back into a pipe needs PipeIndexes.
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, pindex)
+                        ' The tag holds the PipeObj index idx, which the node details look up.
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, idx)
                         n.Tag = t
                     Else
                         Dim n As System.Windows.Forms.TreeNode = AutoSizeIncludeWhenChanges.Nodes.Add(PipeObj(idx).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, idx)
                         n.Tag = t
                     End If
                 ' Both cost-only levels leave the pipe unsized but costed, so they share one
                 ' category.
                 Case GlobalDeclarations.optlevelEnum.optlevelCostInObjective, GlobalDeclarations.optlevelEnum.optlevelCostReportOnly
                     Dim n As System.Windows.Forms.TreeNode = SizeIncludeInCost.Nodes.Add(PipeObj(idx).NumberAndName)
-                    Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, pindex)
+                    Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, idx)
                     n.Tag = t
                 ' Every other flag value, including ones added to the enum later, falls here. That
                 ' keeps each pipe in exactly one category.
                 Case Else
                     Dim n As System.Windows.Forms.TreeNode = SizeExcludeFromCost.Nodes.Add(PipeObj(idx).NumberAndName)
-                    Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, pindex)
+                    Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, idx)
                     n.Tag = t
             End Select
         Next pindex
@@ -79,17 +78,16 @@ Partial Friend Class SizingSummary_Form
                 Select Case JctObj(jindex).SpecificJunctionType.OptimizeFlag
                     Case GlobalDeclarations.optlevelEnum.optlevelCostInObjective
                         Dim n As System.Windows.Forms.TreeNode = AutoSizeAlwaysInclude.Nodes.Add(JctObj(jindex).NumberAndName)
-                        ' As with pipes, the tag stores the position in JctIndexes, not the JctObj
-                        ' index.
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, pindex)
+                        ' As with pipes, the tag stores the JctObj index.
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, jindex)
                         n.Tag = t
                     Case GlobalDeclarations.optlevelEnum.optlevelCostReportOnly
                         Dim n As System.Windows.Forms.TreeNode = SizeIncludeInCost.Nodes.Add(JctObj(jindex).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, jindex)
                         n.Tag = t
                     Case GlobalDeclarations.optlevelEnum.optlevelNone
                         Dim n As System.Windows.Forms.TreeNode = SizeExcludeFromCost.Nodes.Add(JctObj(jindex).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, jindex)
                         n.Tag = t
                 End Select
 
@@ -98,32 +96,32 @@ Partial Friend Class SizingSummary_Form
                     Case GlobalDeclarations.optlevelEnum.optlevelCostInObjective
                         ' eventually may need to break these down into types of valves, but for now assume all general
                         Dim n As System.Windows.Forms.TreeNode = AutoSizeAlwaysInclude.Nodes.Add(JctObj(jindex).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, jindex)
                         n.Tag = t
                     Case GlobalDeclarations.optlevelEnum.optlevelCostReportOnly
                         ' eventually may need to break these down into types of valves, but for now assume all general
                         Dim n As System.Windows.Forms.TreeNode = SizeIncludeInCost.Nodes.Add(JctObj(jindex).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, jindex)
                         n.Tag = t
                     Case GlobalDeclarations.optlevelEnum.optlevelNone
                         ' eventually may need to break these down into types of valves, but for now assume all general
                         Dim n As System.Windows.Forms.TreeNode = SizeExcludeFromCost.Nodes.Add(JctObj(jindex).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, jindex)
                         n.Tag = t
                 End Select
             Else
                 Select Case JctObj(jindex).SpecificJunctionType.OptimizeFlag
                     Case GlobalDeclarations.optlevelEnum.optlevelCostInObjective
                         Dim n As System.Windows.Forms.TreeNode = AutoSizeAlwaysInclude.Nodes.Add(JctObj(jindex).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, jindex)
                         n.Tag = t
                     Case GlobalDeclarations.optlevelEnum.optlevelCostReportOnly
                         Dim n As System.Windows.Forms.TreeNode = SizeIncludeInCost.Nodes.Add(JctObj(jindex).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, jindex)
                         n.Tag = t
                     Case GlobalDeclarations.optlevelEnum.optlevelNone
                         Dim n As System.Windows.Forms.TreeNode = SizeExcludeFromCost.Nodes.Add(JctObj(jindex).NumberAndName)
-                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, pindex)
+                        Dim t As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, jindex)
                         n.Tag = t
                 End Select
             End If
