@@ -198,12 +198,12 @@ Partial Friend Class SizingSummary_Form
                                 ParentNode = CommonControls.AddNodeToTreeView(TVW_Links, "", ParentKey,
                                                                         "Broken Links", 5, Nothing)
                             End If
-                            ParentNode = CommonControls.AddNodeToTreeView(TVW_Links, ParentKey, CNSTPrefixPipeTags & ToSTR(PipeTags(PipeNumber)), PipeObj(PipeIndex).NumberAndName(True, 1, False) + " -- Dependent Design Link", 4, Nothing)
+                            ParentNode = CommonControls.AddNodeToTreeView(TVW_Links, ParentKey, CNSTPrefixPipeTags & ToSTR(PipeIndex), PipeObj(PipeIndex).NumberAndName(True, 1, False) + " -- Dependent Design Link", 4, Nothing)
                         End If
                     Else
                         'Linking error..no ultimate link
                         ParentNode = CommonControls.AddNodeToTreeView(TVW_Links, CNSTRootKey, CNSTPrefixPipeTags & ToSTR(
-                            PipeTags(PipeNumber)), PipeObj(PipeIndex).NumberAndName(True, 1, False) + " -- Linking Error", 5, Nothing)
+                            PipeIndex), PipeObj(PipeIndex).NumberAndName(True, 1, False) + " -- Linking Error", 5, Nothing)
                     End If
                 Else
                     'This pipe is a fixed dimension pipe or not a common size group pipe
