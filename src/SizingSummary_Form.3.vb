@@ -177,12 +177,12 @@ Partial Friend Class SizingSummary_Form
                                                         'create a TagNode object for the pipe tree node
                                                         Dim nTN As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CStr(PipeIdx), True)
 
-                                                        Node = AddNodeToTreeView(TVW_CostDBs, SectionKey, ObjectCostKey, PipeObj(PipeIdx).NumberAndName(True, 1, False), 7, Nothing)
+                                                        Node = AddNodeToTreeView(TVW_CostDBs, SectionKey, AddLossKey, PipeObj(PipeIdx).NumberAndName(True, 1, False) & " - " & AddLossDisplayName, 7, Nothing)
                                                         Node.Tag = nTN
                                                     Else
                                                         Dim nTN As New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CStr(PipeIdx), True)
 
-                                                        Node = AddNodeToTreeView(TVW_CostDBs, SectionKey, ObjectCostKey, PipeObj(PipeIdx).NumberAndName(True, 1, False) & "  **no data**", 10, Nothing)
+                                                        Node = AddNodeToTreeView(TVW_CostDBs, SectionKey, AddLossKey, PipeObj(PipeIdx).NumberAndName(True, 1, False) & " - " & AddLossDisplayName & "  **no data**", 10, Nothing)
                                                         Node.Tag = nTN
                                                     End If
                                                 End If
