@@ -241,10 +241,12 @@ Partial Friend Class SizingDesignRequirements_UC
                                     ' Blanking columns 1 and beyond gives them equal content, so
                                     ' with free merging they join into one empty span beside the
                                     ' label.
-                                    cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, AFT_Grid.Cols - 1)
+                                    If AFT_Grid.Cols > 1 Then
+                                        cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, AFT_Grid.Cols - 1)
 
-                                    'clear the text in this row
-                                    cr.Data = ""
+                                        'clear the text in this row
+                                        cr.Data = ""
+                                    End If
 
 
                                     CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorCSG))), DDCRowIndex, 0, DDCRowIndex, AFT_Grid.Cols - 1)
@@ -384,10 +386,12 @@ Partial Friend Class SizingDesignRequirements_UC
                                 'declare a cellrange
                                 Dim cr As C1.Win.C1FlexGrid.CellRange = New C1.Win.C1FlexGrid.CellRange()
 
-                                cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, AFT_Grid.Cols - 1)
+                                If AFT_Grid.Cols > 1 Then
+                                    cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, AFT_Grid.Cols - 1)
 
-                                'clear the text in this row
-                                cr.Data = ""
+                                    'clear the text in this row
+                                    cr.Data = ""
+                                End If
 
 
                                 ' Same layout as the group case, but tinted with the not-in-group
