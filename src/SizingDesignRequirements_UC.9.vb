@@ -119,7 +119,7 @@ Partial Friend Class SizingDesignRequirements_UC
             .ColumnCollection.RemoveRange(DRIndex, 1)
             'There is no header change and so the header panel is not reset
             For col = 1 To .Cols - 1
-                ark = PumpConstraints.GetConstraintTypeFromText(.TextMatrix(0, col))
+                ark = col
                 'Set it to the number saved in the header associated with it
                 CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
             Next col
@@ -221,7 +221,7 @@ Partial Friend Class SizingDesignRequirements_UC
             .ColumnCollection.RemoveRange(DRIndex, 1)
             'There is no header change and so the header panel is not reset
             For col = 1 To .Cols - 1
-                ark = CVConstraints.GetConstraintTypeFromText(.TextMatrix(0, col))
+                ark = col
                 'Set it to the number saved in the header associated with it
                 CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
             Next col
@@ -332,7 +332,7 @@ Partial Friend Class SizingDesignRequirements_UC
             ' matching the offset used in the removal above.
             cs = If((ActiveDesignReqObjType = constraintTypeEnum.constraintJcts), 2, 1)
             For col = cs To .Cols - 1
-                ark = JctConstraints.GetConstraintTypeFromText(.TextMatrix(0, col))
+                ark = col
                 'Set it to the number saved in the header associated with it
                 CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
             Next col
