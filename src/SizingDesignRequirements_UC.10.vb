@@ -141,6 +141,8 @@ Partial Friend Class SizingDesignRequirements_UC
             End With
         Catch ex As Exception
             ShowMessage(ex, Me, "")
+        Finally
+            DRNameForm.Dispose()
         End Try
     End Sub
 
