@@ -87,6 +87,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)
+                .Dispose()
             End With
 
             ' Only Cancel stops the deletion, and it returns False so the caller keeps the grid
@@ -199,6 +200,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)
+                .Dispose()
             End With
 
             If Result = Windows.Forms.DialogResult.Cancel Then
@@ -304,6 +306,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)
+                .Dispose()
             End With
 
             If Result = Windows.Forms.DialogResult.Cancel Then
@@ -593,6 +596,8 @@ Partial Friend Class SizingDesignRequirements_UC
             ' Errors are shown to the user and not rethrown. Changes made before the failure, such
             ' as a created set, are not undone.
             ShowMessage(ex, Me, "")
+        Finally
+            DesignReqNameFrm.Dispose()
         End Try
 
     End Sub
