@@ -325,4 +325,56 @@ Public Class SizingTests
         End Try
     End Sub
 
+    ' Issue 74 (SizingDesignRequirements_UC.10.vb): a general junction design requirement renamed on
+    ' the Design Requirements page shows its new name over its own column of the application grid,
+    ' column 2 after the junction type column; the type column keeps its title.
+    <Test>
+    Public Sub RenamingAGeneralJunctionRequirementRenamesItsOwnColumn()
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        Dim Recent = FORMSizingPanel.mostRecentDRObjectType
+        Try
+            Dim Log = RunWithDialogs(Sub()
+                                         FORMMDI.tb_Window_Sizing.PerformClick()
+                                         ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                                         CType(ShownPage(), SizingObjective_UC).OPT_Size.PerformClick()
+                                         ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelDesignRequirements)
+                                         Dim Tabs = CType(ShownPage(), SizingDesignRequirements_UC).TBS_DesignRequirementType
+                                         Tabs.SelectedTab = Tabs.TabPages("TAB_GeneralJunctions")
+                                     End Sub)
+            Assert.That(Log.Failure, [Is].Null)
+            Dim Requirements = CType(ShownPage(), SizingDesignRequirements_UC)
+            ' A new requirement; then its row clicked, which enables Rename, and Rename with
+            ' "Renamed" typed.
+            For Each Clicked In {Requirements.BTN_NewDR, Requirements.BTN_RenameDR}
+                Log = RunWithDialogs(Sub()
+                                         If Clicked Is Requirements.BTN_RenameDR Then
+                                             ClickCell(Requirements.GRD_DesignRequirements, 1, 1)
+                                             GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Requirements.GRD_DesignRequirements, {EventArgs.Empty})
+                                         End If
+                                         Clicked.PerformClick()
+                                     End Sub,
+                    Function(F)
+                        If Not TypeOf F Is General_Textbox_Form Then Return False
+                        If Clicked Is Requirements.BTN_RenameDR Then CType(F, General_Textbox_Form).TXT_Name.Text = "Renamed"
+                        CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                        Return True
+                    End Function)
+                Assert.That(Log.Failure, [Is].Null)
+                Assert.That(Log.Messages, [Is].Empty)
+            Next
+            Assert.That(JctConstraints.ConstraintSet(1).SetName, [Is].EqualTo("Renamed"))
+            With Requirements.GRD_DesignReqApplication
+                Assert.That({CStr(.TextMatrix(0, 1)), CStr(.TextMatrix(0, 2))}, [Is].EqualTo({"Junction" & vbCrLf & "Type", "Renamed"}))
+            End With
+        Finally
+            ' Later tests open the page on the pipes as before, from the first step.
+            FORMSizingPanel.mostRecentDRObjectType = Recent
+            RunWithDialogs(Sub() ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective))
+        End Try
+        NewModelClearingOutput()
+    End Sub
+
 End Class
