@@ -177,7 +177,7 @@ Partial Module SolveMod
                         ' In the grid fallback, standard or normal units replace Colfactor with a
                         ' per-row factor from GetStdOrNormConvFactor. That factor also carries
                         ' over to later rows in this loop.
-                        If Units_Mod.IsStdNormFlow(Units) Then Colfactor = GetStdOrNormConvFactor(ComponentData.objtypesEnum.objtypePumpSummary, Index, p, Units, TimeStep) 'For both turbo and positive displacement pumps
+                        If ConvertUnits AndAlso Units_Mod.IsStdNormFlow(Units) Then Colfactor = GetStdOrNormConvFactor(ComponentData.objtypesEnum.objtypePumpSummary, Index, p, Units, TimeStep) 'For both turbo and positive displacement pumps
                         TempArray(p) = Colfactor * dP
                     End If
                 Next p
