@@ -163,7 +163,7 @@ Partial Module SolveMod
 							' Standard or normal flow units need a factor for this particular row,
 							' because the general mass factor set before the loop does not cover
 							' them.
-							If IsStdNormFlow(Units) Then
+							If ConvertUnits = True AndAlso IsStdNormFlow(Units) Then
 								ConvertFactor = GetStdOrNormConvFactor(objtypesEnum.objtypeValveSummary, Index, TempValveIndex, Units, TimeStep)
 							End If
 							TempArray(TempValveIndex) = ConvertFactor * OutputVarVal
