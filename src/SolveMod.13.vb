@@ -100,7 +100,7 @@ Partial Module SolveMod
                     Else
                         ' Standard or normal flow units from the file need a per-row factor, taken
                         ' for this row and time step.
-                        If IsStdNormFlow(Units) Then
+                        If ConvertUnits AndAlso IsStdNormFlow(Units) Then
                             UnitMultiplier = GetStdOrNormConvFactor(objtypesEnum.objtypeHexSummary, Index, I, Units, TimeStep)
                         End If
                         TempArray(I) = UnitMultiplier * Value
