@@ -155,7 +155,7 @@ Partial Module SolveMod
                                 '==============================================================================
                                 ' Check for highest alert violation
                                 Select Case GlobalDeclarations.FORMMDI.AnalysisType
-                                    Case analysisTypeEnum.analysisTypeSteady
+                                    Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
                                         ' A steady run has one value per pipe, so the minimum and
                                         ' maximum are both that value.
                                         GetPipeOutputVars(PipeMinMaxArr, Parameter, UnitsStr, PipeIndex, False, True, -1, UseOutputFileOnly)   ' PipeMinMaxArr just keeps an array to hold the alert param value for each pipe. We have to loop through all alerts regardless of type/object, so this just serves as a way to store data.
