@@ -111,7 +111,7 @@ Partial Module SolveMod
                                             Units = .Units
 
                                             Select Case FORMMDI.AnalysisType
-                                                Case analysisTypeEnum.analysisTypeSteady
+                                                Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
                                                     ' A negative ParamID has no summary column, so the
                                                     ' read is skipped here and the grid coloring below
                                                     ' is skipped as well.
