@@ -169,7 +169,7 @@ Partial Module SolveMod
                                 If CalcParamIndex <> 0 And Not MinimumIsViolated Then
                                     DesignMinMaxAlert = .Units
                                     Select Case GlobalDeclarations.FORMMDI.AnalysisType
-                                        Case GlobalDeclarations.analysisTypeEnum.analysisTypeSteady
+                                        Case GlobalDeclarations.analysisTypeEnum.analysisTypeSteady, GlobalDeclarations.analysisTypeEnum.analysisTypeTransientWH
                                             If CalcParamIndex >= 0 Then
                                                 Dim objectIDs(1) As Integer
                                                 objectIDs(1) = JctIndex
