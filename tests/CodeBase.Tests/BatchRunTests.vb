@@ -101,6 +101,44 @@ Public Class BatchRunTests
         Assert.That(Flows(0), [Is].EqualTo(2.59).Within(0.5).Percent)
     End Sub
 
+    ' A batch list file whose CONVERT entry comes before a saved model: the model is converted and
+    ' saved, and the batch status says so once (SolveMod.40.vb).
+    <Test>
+    Public Sub BatchConvertReportsEachModelConvertedOnce()
+        Dim OutFile As String = Nothing
+        Dim Flow As Double
+        Dim ModelPath = SavedModel("100", "90", "1000", OutFile, Flow)
+        Dim ListPath = IO.Path.Combine(IO.Path.GetTempPath(), "BatchConvert" & Guid.NewGuid().ToString("N") & ".lst")
+        IO.File.WriteAllLines(ListPath, {"CONVERT", ModelPath})
+        Files.Add(ListPath)
+        Dim Status As New List(Of String)
+        Dim Log = RunWithDialogs(
+            Sub() BehindLicenceCheck(Function()
+                                         FORMMDI.tb_File_startBatchRun.PerformClick()
+                                         Return True
+                                     End Function),
+            Function(F As Form)
+                Dim Batch = TryCast(F, BatchManager_Form)
+                If Batch Is Nothing Then Return False
+                Dim Load = RunWithDialogs(Sub() Batch.BTN_LoadListFile.PerformClick(), AnswerFile(ListPath))
+                Assert.That(Load.Failure, [Is].Null)
+                Dim Run = RunWithDialogs(Sub() Batch.BTN_Start.PerformClick(),
+                                         Function(D As Form)
+                                             Dim Info = TryCast(D, General_Info_Form)
+                                             If Info Is Nothing Then Return False
+                                             Status.AddRange(Info.LST_Info.Items.Cast(Of Object).Select(Function(Item) Item.ToString()))
+                                             Info.BTN_Close.PerformClick()
+                                             Return True
+                                         End Function)
+                Assert.That(Run.Failure, [Is].Null)
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Status.Where(Function(Line) Line.Trim() <> ""),
+                    [Is].EqualTo({"CONVERT", ModelPath, "  - Model Converted And Saved Successfully",
+                                  "All batch runs completed without errors!"}))
+    End Sub
+
     ' A batch's test export (an entry TEST_EXPORT_ACTIVE before its models, SolveMod.40.vb) gathers
     ' each model's graphs (CompareTools.Tools.GetGraphs); for a model with no graph list items it
     ' ends the graph process as it does after exporting graphs, the main window's controls enabled.
