@@ -309,6 +309,26 @@ Public Class SteadyRunTests
         Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.FrictionFactor, ""), [Is].EqualTo(0.017).Within(0.5).Percent)
     End Sub
 
+    ' SolveMod.49.vb: a run whose flow loop converges on the last pass its iteration limit allows
+    ' (the limit set to the passes the same model took) completes with no convergence error.
+    <Test>
+    Public Sub RunConvergingOnTheLastAllowedPassCompletes()
+        RunOnePipeAirModel()
+        Dim Passes As Integer = TotalFlowIterations
+        NewModelClearingOutput()
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        Dim OldMax As Integer = ComponentData.SolutionData.MaxIterations
+        ComponentData.SolutionData.MaxIterations = Passes
+        Try
+            RunToCompletion("LastPass")
+        Finally
+            ComponentData.SolutionData.MaxIterations = OldMax
+        End Try
+    End Sub
+
     ' F2: the Output window's pipe and junction tables show the run's flow and pressures by default.
     <Test>
     Public Sub OutputTablesShowTheFlowAndPressures()
