@@ -30,6 +30,7 @@ Partial Module Solver3
                 .ShowDataWithArray(0, 0, MsgText, NotFoundCount, True, True)
             End With
             GenInfoForm.ShowDialog()
+            GenInfoForm.Dispose()
         End If
         Return 0
     End Function
