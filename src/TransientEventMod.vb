@@ -485,6 +485,7 @@ Module TransientEventMod
             End With
             GenInfoForm.StartPosition = FormStartPosition.CenterParent
             GenInfoForm.ShowDialog(FORMWorkspace)
+            GenInfoForm.Dispose()
             Return False
         End If
 
