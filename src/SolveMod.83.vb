@@ -122,7 +122,7 @@ Partial Module SolveMod
             For jj = 1 To RowCount2
                 ' Status must be set before the numeric branch, which reads SolutionStatus to
                 ' choose the "No Solution" text.
-                JctObj(System.Math.Abs(JctIndex(jj))).SolutionStatus = GetSpecCondAndStatus(objtypesEnum.objtypeTankSummary, jj, 60, ScenarioIndex)
+                JctObj(System.Math.Abs(JctIndex(jj))).SolutionStatus = GetSpecCondAndStatus(objtypesEnum.objtypeTankSummary, TankSumRow(jj), 60, ScenarioIndex)
             Next
             For i = 1 To CountSysParams
                 If TankTransSumOutputParams(SysParamIndex(i)).TextOnlyOutput Then
