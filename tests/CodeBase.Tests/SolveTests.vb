@@ -62,4 +62,15 @@ Public Class SolveTests
         Assert.That(CommonNumbers.FormatNum("-123.456", 4, 0), [Is].EqualTo("-123.5"))
     End Sub
 
+    ' Issue 74 (Solver3.vb): a cross-flow exchanger whose unmixed stream has the larger capacity rate
+    ' (2 against 1, so Cr 0.5), NTU 3, has the effectiveness of the Cmin-mixed relation,
+    ' 1 - Exp(-(1 - Exp(-Cr NTU)) / Cr) = 0.7885, whichever stream is the unmixed one (types 4 and 5).
+    <Test>
+    Public Sub CrossFlowEffectivenessWithTheLargerStreamUnmixed()
+        StartBehindLicenceCheck()
+        Dim CMax, CMin As Single
+        Assert.That(CalcHexEffectiveness(4, 3, 2, 1, CMax, CMin), [Is].EqualTo(0.7885).Within(0.1).Percent)
+        Assert.That(CalcHexEffectiveness(5, 3, 1, 2, CMax, CMin), [Is].EqualTo(0.7885).Within(0.1).Percent)
+    End Sub
+
 End Class
