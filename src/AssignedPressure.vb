@@ -3768,7 +3768,7 @@ Friend Class AssignedPressure
     ''' </summary>
     Public Sub ReorderPipeValues(ByRef OrigPipeTags() As Integer, NumOldPipes As Integer)
 
-        If Not EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next
 
         If ParentJctIndex <= 0 Then Exit Sub
         If Not NumOldPipes = JctObj(ParentJctIndex).NumberOfPipes Then Exit Sub
