@@ -3324,7 +3324,7 @@ Friend Class Branch
     ''' </summary>
     Public Sub ReorderPipeValues(ByRef OrigPipeTags() As Integer, ByVal NumOldPipes As Integer)
 
-        If Not EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next
         Dim PipePtr As Integer
         Dim PipeLine As Integer
         Dim TempK_In() As Single
