@@ -564,7 +564,7 @@ Partial Friend Class Tank
         Dim OrigR_D() As Single
         Dim OrigPipeDepth() As Single
         Dim NewPipeNumber As Integer, OldPipeNumber As Integer
-        If Not EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next
 
         If ParentJctIndex <= 0 Then Exit Sub
         ' Reordering only maps positions between lists of equal length. If pipes were added or
