@@ -113,4 +113,22 @@ Public Class ApiSetValueTests
         RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
     End Sub
 
+    ' Issue 74: a tank's surface pressure that is refused (below zero absolute in the units given)
+    ' leaves the tank's pressure and its units as they were, so the stored number keeps its meaning.
+    <Test>
+    Public Sub TankRefusedSurfacePressureKeepsItsUnits()
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Api.AFTAPICreateNewModel()
+        Api.AFTAPIAddJctByCoords(JunctionTypeEnum.TANK, 1, 100, 200)
+        Dim SurfPres = AFTAPIParameters.APIParamJunctionTankInput.SurfPressure
+        Assert.That(Api.AFTAPISetTankValue(1, SurfPres, "20", "psia"), Does.Contain("<error>None</error>"))
+        Api.AFTAPISetTankValue(1, SurfPres, "-20", "psig")
+        Assert.That(JctObj(1).JTank.SurfacePressure, [Is].EqualTo(20.0F).Within(0.001))
+        Assert.That(JctObj(1).JTank.SurfacePressureUnits, [Is].EqualTo("psia"))
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
 End Class
