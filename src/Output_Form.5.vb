@@ -9,7 +9,7 @@ Partial Friend Class Output_Form
 
     Friend Sub Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim OutputBitmap As New System.Drawing.Bitmap(FORMMenus.tb_Window_Output.Image)
-        Me.Icon = System.Drawing.Icon.FromHandle(OutputBitmap.GetHicon())
+        Me.Icon = CommonControls.IconFromBitmap(OutputBitmap)
         tb_ZoomGlobalTrack.EditValue = 100
         AFTBarModule.AddToolBar(StandaloneBarDockControl1, FORMMenus.tsb_Output)
         CommonControls.SetFonts(Me)
