@@ -203,7 +203,7 @@ Partial Friend Class VisualReport_Form
 
         ' The window icon is taken from the Visual Report toolbar image.
         Dim Animation As New Bitmap(FORMMenus.tb_Window_VisualReport.Image)
-        Me.Icon = System.Drawing.Icon.FromHandle(Animation.GetHicon)
+        Me.Icon = IconFromBitmap(Animation)
 
         AFTBarModule.AddToolBar(StandaloneBarDockControl1, FORMMenus.tsb_Visual_Report)
         ' The designer Tag is replaced by the enum value that identifies this window.
