@@ -488,7 +488,7 @@ Partial Friend Class Workspace_Form
 
         'Icon for form
         Dim btm As New System.Drawing.Bitmap(FORMMenus.tb_Window_Workspace.Image)
-        Me.Icon = System.Drawing.Icon.FromHandle(btm.GetHicon())
+        Me.Icon = CommonControls.IconFromBitmap(btm)
 
         Dim handOpenImage As System.Drawing.Bitmap = My.Resources.aft16_hand
         ' The pink colour in these resources is the transparency key for the cursors.
