@@ -149,7 +149,7 @@ Friend Class MDIControls_Form
 
         Try
             Dim img As Bitmap = tbScenario.Image.Clone
-            Me.Icon = System.Drawing.Icon.FromHandle(img.GetHicon)
+            Me.Icon = IconFromBitmap(img)
         Catch ex As Exception
 
         End Try
