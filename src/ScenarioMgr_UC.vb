@@ -1654,7 +1654,7 @@ Friend Class ScenarioMgr_UC
         Next
 
         Dim bm As Bitmap = New Bitmap(FORMMenus.tb_Common_ScenarioManager.Image)
-        Me.Icon = Icon.FromHandle(bm.GetHicon)
+        Me.Icon = CommonControls.IconFromBitmap(bm)
 
         Splitter1.BackColor = FORMMenus.MDIBackColor
         TVW_Scenarios.BackColor = FORMMenus.MDIBackColorLight
