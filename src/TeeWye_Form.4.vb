@@ -248,6 +248,7 @@ Partial Friend Class TeeWye_Form
 		End If
 		' The angle marker is always drawn, rotated only when RotateFlag is set.
 		g.DrawImage(My.Resources.Tee_Angle, PosDelta)
+		g.Dispose()
 
 		Return OutputBitmap       'return the result
 
