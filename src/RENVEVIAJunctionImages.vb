@@ -682,6 +682,7 @@ Public Class RENVEVIAJunctionImages
         Dim g As System.Drawing.Graphics
         g = System.Drawing.Graphics.FromImage(b)
         DrawString(g, b, props.Point, props.Text, props.Font, rot)
+        g.Dispose()
         Return b
     End Function
 
@@ -790,6 +791,7 @@ Public Class RENVEVIAJunctionImages
         g = System.Drawing.Graphics.FromImage(b)
         ' The bitmap is drawn onto itself through the remap, and the same instance is returned.
         g.DrawImage(bmp, rect, 0, 0, width, height, GraphicsUnit.Pixel, attributes)
+        g.Dispose()
 
 
         Return bmp
