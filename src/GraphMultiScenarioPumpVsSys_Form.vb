@@ -410,6 +410,7 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
             Dim gr As System.Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
             ' The caption starts after seven slots, at x = 55.
             gr.DrawString(Caption, grdMulti.Font, Brushes.Black, 7 * figurewidth - 1, 2)
+            gr.Dispose()
         Else
             If PlotType = CGraphDataSeries.PlotTypeEnum.none Then
                 Dim gr As System.Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
@@ -426,11 +427,13 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
                     Case Else
                         gr.DrawString("(Unknown)", grdMulti.Font, Brushes.Black, sz.Width + 10, 2)
                 End Select
+                gr.Dispose()
 
             Else
                 ' With ShowColors off, series rows show only the caption, at x = 2.
                 Dim gr As System.Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
                 gr.DrawString(Caption, grdMulti.Font, Brushes.Black, 2, 2)
+                gr.Dispose()
             End If
 
         End If
