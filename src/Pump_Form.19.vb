@@ -130,6 +130,7 @@ Partial Class Pump_Form
             End If
 
             freeImgGraph.DrawRectangle(redPen, redQ)
+            freeImgGraph.Dispose()
             IMG_4Q.Image = freeImg
 
         ElseIf OPT_HydroModel_MC.Checked = True And OPT_Category_PAT.Checked = False Then
