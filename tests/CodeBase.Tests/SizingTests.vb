@@ -377,4 +377,70 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
+    ' The Candidate Sets page of a new model with P1 sized, holding one candidate set of the
+    ' shipped steel's Sch 40 sizes for each name, made with New Set as a user does it.
+    Private Function CandidateSetsPageWith(ByVal ParamArray Names() As String) As SizingCandidateSets_UC
+        Dim Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        Dim Log = RunWithDialogs(Sub()
+                                     FORMMDI.tb_Window_Sizing.PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                                     CType(ShownPage(), SizingObjective_UC).OPT_Size.PerformClick()
+                                     CType(ShownPage(), SizingObjective_UC).OPT_Obj_PipeWeight.PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelSizeCostAssignments)
+                                     Dim Assignments As SizingCostAssignments_UC = CType(ShownPage(), SizingCostAssignments_UC)
+                                     Assignments.BTN_Select_All.PerformClick()
+                                     CType(Assignments.Controls.Find("BTN_AlwaysInclude", True)(0), Button).PerformClick()
+                                     ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelCandidateSets)
+                                 End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Dim Sets As SizingCandidateSets_UC = CType(ShownPage(), SizingCandidateSets_UC)
+        For Each Name In Names
+            Log = RunWithDialogs(Sub() Sets.BTN_NewSet.PerformClick(),
+                Function(F)
+                    If TypeOf F Is General_Textbox_Form Then
+                        CType(F, General_Textbox_Form).TXT_Name.Text = Name
+                        CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                        Return True
+                    End If
+                    Dim Create = TryCast(F, CreateCandidateSet_Form)
+                    If Create Is Nothing Then Return False
+                    Create.CMB_PipeMaterials.SelectedIndex = Create.CMB_PipeMaterials.RENVEVIAList.Select(Function(Item) Item.Name).ToList().IndexOf("Steel")
+                    Create.TVW_MaterialSizes.SelectedNode = Create.TVW_MaterialSizes.Nodes.Cast(Of TreeNode).Single(Function(N) N.Text = "Sch 40")
+                    Create.BTN_Add.PerformClick()
+                    Create.BTN_OK.PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+        Next
+        Return Sets
+    End Function
+
+    ' Clicks the name of candidate set SetIndex on the Candidate Sets page, selecting it.
+    Private Shared Sub SelectCandidateSet(ByVal Sets As SizingCandidateSets_UC, ByVal SetIndex As Integer)
+        Dim Grid = Sets.GRD_CandidateSets
+        ClickCell(Grid, Enumerable.Range(1, Grid.Rows - 1).First(Function(Row) CInt(Grid.RowData(Row)) = SetIndex), 0)
+    End Sub
+
+    ' Issue 74 (SizingCandidateSets_UC.vb): a candidate set that no pipe uses, deleted on the
+    ' Candidate Sets page, marks the model changed, so the deletion is not lost unsaved.
+    <Test>
+    Public Sub DeletingAnUnusedCandidateSetMarksTheModelChanged()
+        Dim Sets = CandidateSetsPageWith("Unused Set")
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Log = RunWithDialogs(Sub()
+                                     SelectCandidateSet(Sets, 1)
+                                     Sets.BTN_DeleteSet.PerformClick()
+                                 End Sub)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(NumberOfProjectPipeSizeRanges, [Is].EqualTo(0))
+        Assert.That(ModelSavedFlag, [Is].Not.EqualTo(ModelSaveFlagEnum.modelIsSaved))
+        ' Back to the first step, where the window opens again for later tests.
+        Log = RunWithDialogs(Sub() ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective))
+        Assert.That(Log.Failure, [Is].Null)
+        NewModelClearingOutput()
+    End Sub
+
 End Class
