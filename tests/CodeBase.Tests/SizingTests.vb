@@ -443,4 +443,28 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
+    ' Issue 74 (SizingCandidateSets_UC.vb): renaming a candidate set to the name of another is
+    ' refused with a message, as New Set refuses it; both sets keep their own names.
+    <Test>
+    Public Sub RenamingACandidateSetToAnotherSetsNameIsRefused()
+        Dim Sets = CandidateSetsPageWith("Set A", "Set B")
+        Dim Log = RunWithDialogs(Sub()
+                                     SelectCandidateSet(Sets, 1)
+                                     Sets.BTN_RenameSet.PerformClick()
+                                 End Sub,
+            Function(F)
+                If Not TypeOf F Is General_Textbox_Form Then Return False
+                CType(F, General_Textbox_Form).TXT_Name.Text = "Set B"
+                CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(String.Join(" | ", Log.Messages), Does.Contain("A Candidate Set with the name Set B already exists."))
+        Assert.That({PipeSizeRange(1).Name, PipeSizeRange(2).Name}, [Is].EqualTo({"Set A", "Set B"}))
+        ' Back to the first step, where the window opens again for later tests.
+        Log = RunWithDialogs(Sub() ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective))
+        Assert.That(Log.Failure, [Is].Null)
+        NewModelClearingOutput()
+    End Sub
+
 End Class
