@@ -241,10 +241,12 @@ Partial Friend Class SizingDesignRequirements_UC
                                     ' Blanking columns 1 and beyond gives them equal content, so
                                     ' with free merging they join into one empty span beside the
                                     ' label.
-                                    cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, AFT_Grid.Cols - 1)
+                                    If AFT_Grid.Cols > 1 Then
+                                        cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, AFT_Grid.Cols - 1)
 
-                                    'clear the text in this row
-                                    cr.Data = ""
+                                        'clear the text in this row
+                                        cr.Data = ""
+                                    End If
 
 
                                     CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorCSG))), DDCRowIndex, 0, DDCRowIndex, AFT_Grid.Cols - 1)
@@ -384,10 +386,12 @@ Partial Friend Class SizingDesignRequirements_UC
                                 'declare a cellrange
                                 Dim cr As C1.Win.C1FlexGrid.CellRange = New C1.Win.C1FlexGrid.CellRange()
 
-                                cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, AFT_Grid.Cols - 1)
+                                If AFT_Grid.Cols > 1 Then
+                                    cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, AFT_Grid.Cols - 1)
 
-                                'clear the text in this row
-                                cr.Data = ""
+                                    'clear the text in this row
+                                    cr.Data = ""
+                                End If
 
 
                                 ' Same layout as the group case, but tinted with the not-in-group
@@ -627,7 +631,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     DDCRowIndex = DDCRowIndex + 1
 
                     ' The same single label row rule as for pumps. Cells 1 onward are blanked
-                    ' without a column-count check here.
+                    ' only when constraint columns exist.
                     If JctObj(Count).SpecificJunctionType.optimizeflag = optlevelEnum.optlevelDependentDesignCase And IsFirstRow Then
                         IsFirstRow = False
 
@@ -637,10 +641,12 @@ Partial Friend Class SizingDesignRequirements_UC
 
                         Dim cr As C1.Win.C1FlexGrid.CellRange = New C1.Win.C1FlexGrid.CellRange()
 
-                        cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, CV_DradaVan.Cols - 1)
+                        If CV_DradaVan.Cols > 1 Then
+                            cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, CV_DradaVan.Cols - 1)
 
-                        'clear the text in this row
-                        cr.Data = ""
+                            'clear the text in this row
+                            cr.Data = ""
+                        End If
 
                         CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorNotInGroup))), DDCRowIndex, 0, DDCRowIndex, CV_DradaVan.Cols - 1)
                         CommonControls.SetGridCellDataString(GRD_DesignReqApplication, "DDC", DDCRowIndex, 0)

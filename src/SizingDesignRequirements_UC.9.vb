@@ -87,6 +87,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)
+                .Dispose()
             End With
 
             ' Only Cancel stops the deletion, and it returns False so the caller keeps the grid
@@ -119,7 +120,7 @@ Partial Friend Class SizingDesignRequirements_UC
             .ColumnCollection.RemoveRange(DRIndex, 1)
             'There is no header change and so the header panel is not reset
             For col = 1 To .Cols - 1
-                ark = PumpConstraints.GetConstraintTypeFromText(.TextMatrix(0, col))
+                ark = col
                 'Set it to the number saved in the header associated with it
                 CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
             Next col
@@ -199,6 +200,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)
+                .Dispose()
             End With
 
             If Result = Windows.Forms.DialogResult.Cancel Then
@@ -221,7 +223,7 @@ Partial Friend Class SizingDesignRequirements_UC
             .ColumnCollection.RemoveRange(DRIndex, 1)
             'There is no header change and so the header panel is not reset
             For col = 1 To .Cols - 1
-                ark = CVConstraints.GetConstraintTypeFromText(.TextMatrix(0, col))
+                ark = col
                 'Set it to the number saved in the header associated with it
                 CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
             Next col
@@ -304,6 +306,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     .ShowOKCancel()
                 End If
                 Result = .ShowDialog(Me)
+                .Dispose()
             End With
 
             If Result = Windows.Forms.DialogResult.Cancel Then
@@ -332,7 +335,7 @@ Partial Friend Class SizingDesignRequirements_UC
             ' matching the offset used in the removal above.
             cs = If((ActiveDesignReqObjType = constraintTypeEnum.constraintJcts), 2, 1)
             For col = cs To .Cols - 1
-                ark = JctConstraints.GetConstraintTypeFromText(.TextMatrix(0, col))
+                ark = col
                 'Set it to the number saved in the header associated with it
                 CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
             Next col
@@ -593,6 +596,8 @@ Partial Friend Class SizingDesignRequirements_UC
             ' Errors are shown to the user and not rethrown. Changes made before the failure, such
             ' as a created set, are not undone.
             ShowMessage(ex, Me, "")
+        Finally
+            DesignReqNameFrm.Dispose()
         End Try
 
     End Sub

@@ -111,7 +111,7 @@ Partial Module SolveMod
                                             Units = .Units
 
                                             Select Case FORMMDI.AnalysisType
-                                                Case analysisTypeEnum.analysisTypeSteady
+                                                Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
                                                     ' A negative ParamID has no summary column, so the
                                                     ' read is skipped here and the grid coloring below
                                                     ' is skipped as well.
@@ -218,7 +218,7 @@ Partial Module SolveMod
                                                                     ErrorMsg.Add(StripAvg(ToSTR(.Value) & " " & GetCustomDisplayUnit(HexSumOutputParams(.Parameter).UnitType, .Units)))
                                                                 End If
                                                                 ErrorMsg.Add(JctObj(j).NumberAndName(False, 1, True) & TestDesc)
-                                                                MsgType = MessageMgr.messageTypeEnum.DAHeatExMinSteady
+                                                                MsgType = MessageMgr.messageTypeEnum.DAHeatExMaxSteady
                                                             End If
                                                         Else
                                                             If .Parameter >= 0 Then
@@ -229,7 +229,7 @@ Partial Module SolveMod
                                                                     ErrorMsg.Add(StripAvg(ToSTR(.Value) & " " & GetCustomDisplayUnit(HexSumOutputParams(.Parameter).UnitType, .Units)))
                                                                 End If
                                                                 ErrorMsg.Add(JctObj(j).NumberAndName(False, 1, True) & TestDesc)
-                                                                MsgType = MessageMgr.messageTypeEnum.DAHeatExMin
+                                                                MsgType = MessageMgr.messageTypeEnum.DAHeatExMax
                                                             End If
                                                         End If
                                                         If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then

@@ -309,6 +309,26 @@ Public Class SteadyRunTests
         Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.FrictionFactor, ""), [Is].EqualTo(0.017).Within(0.5).Percent)
     End Sub
 
+    ' SolveMod.49.vb: a run whose flow loop converges on the last pass its iteration limit allows
+    ' (the limit set to the passes the same model took) completes with no convergence error.
+    <Test>
+    Public Sub RunConvergingOnTheLastAllowedPassCompletes()
+        RunOnePipeAirModel()
+        Dim Passes As Integer = TotalFlowIterations
+        NewModelClearingOutput()
+        Api = NewAirModel()
+        AddAssignedPressure(Api, 1, 100, 200, "100")
+        AddAssignedPressure(Api, 2, 500, 200, "90")
+        AddPipe(Api, 1, 1, 2, "1000")
+        Dim OldMax As Integer = ComponentData.SolutionData.MaxIterations
+        ComponentData.SolutionData.MaxIterations = Passes
+        Try
+            RunToCompletion("LastPass")
+        Finally
+            ComponentData.SolutionData.MaxIterations = OldMax
+        End Try
+    End Sub
+
     ' F2: the Output window's pipe and junction tables show the run's flow and pressures by default.
     <Test>
     Public Sub OutputTablesShowTheFlowAndPressures()
@@ -449,6 +469,17 @@ Public Class SteadyRunTests
         RunToCompletion("NoFlowPath")
         Dim Profile = ShowProfile("Pressure Static", False, 2).Series.Cast(Of DevExpress.XtraCharts.Series).Single()
         Assert.That(Profile.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Max(Function(P) P.NumericalArgument), [Is].EqualTo(1500).Within(0.1).Percent)
+    End Sub
+
+    ' Issue 74 (SolutionProgress_Form.vb): Pause in the progress window (or the API's pause) offers
+    ' View Output, Workspace and Graphs, to look at the results so far.
+    <Test>
+    Public Sub PauseOffersTheResultsSoFar()
+        StartBehindLicenceCheck()
+        Using Progress As New SolutionProgress_Form
+            Progress.APIPause()
+            Assert.That({Progress.BTN_ViewOutput.Enabled, Progress.BTN_ViewWorkspace.Enabled, Progress.BTN_ViewGraphs.Enabled}, Has.All.True)
+        End Using
     End Sub
 
 End Class
