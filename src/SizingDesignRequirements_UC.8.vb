@@ -449,7 +449,6 @@ Friend Partial Class SizingDesignRequirements_UC
         Dim ConstraintName As String = PipeConstraints.ConstraintSet(DRIndex).SetName
         Dim for_index As Integer
         Dim ConstraintIndex As Integer
-        Dim ConstraintType As Integer
         Dim PipeUseListNumPipesWithConstraint As Integer = 0
         Dim PipeUseList() As String
         Dim DeleteResult As DialogResult
@@ -523,8 +522,7 @@ Friend Partial Class SizingDesignRequirements_UC
             ' Removing a column shifts later columns left, so every header's cell data is
             ' reset to its new column index.
             For for_index = 1 To .Cols - 1
-                ConstraintType = for_index
-                CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ConstraintType, 0, for_index)
+                CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, for_index, 0, for_index)
             Next for_index
             .Visible = True
         End With

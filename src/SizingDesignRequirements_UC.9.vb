@@ -120,9 +120,8 @@ Partial Friend Class SizingDesignRequirements_UC
             .ColumnCollection.RemoveRange(DRIndex, 1)
             'There is no header change and so the header panel is not reset
             For col = 1 To .Cols - 1
-                ark = col
-                'Set it to the number saved in the header associated with it
-                CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
+                'Set it to its new column index
+                CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, col, 0, col)
             Next col
 
             .Visible = True
@@ -223,9 +222,8 @@ Partial Friend Class SizingDesignRequirements_UC
             .ColumnCollection.RemoveRange(DRIndex, 1)
             'There is no header change and so the header panel is not reset
             For col = 1 To .Cols - 1
-                ark = col
-                'Set it to the number saved in the header associated with it
-                CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
+                'Set it to its new column index
+                CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, col, 0, col)
             Next col
 
             .Visible = True
@@ -335,9 +333,8 @@ Partial Friend Class SizingDesignRequirements_UC
             ' matching the offset used in the removal above.
             cs = If((ActiveDesignReqObjType = constraintTypeEnum.constraintJcts), 2, 1)
             For col = cs To .Cols - 1
-                ark = col
-                'Set it to the number saved in the header associated with it
-                CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, ark, 0, col)
+                'Set it to its new column index
+                CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, col, 0, col)
             Next col
 
             .Visible = True
