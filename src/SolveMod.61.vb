@@ -96,7 +96,7 @@ Partial Module SolveMod
     ''' <summary>
     ''' True when Token occurs in Tag as a whole token, that is followed by "J", "P" or the end.
     ''' </summary>
-    Private Function ClosedByTagHasToken(ByVal Tag As String, ByVal Token As String) As Boolean
+    Friend Function ClosedByTagHasToken(ByVal Tag As String, ByVal Token As String) As Boolean
         Dim Pos As Integer = Tag.IndexOf(Token)
         Do While Pos <> -1
             If Pos + Token.Length = Tag.Length OrElse Tag(Pos + Token.Length) = "J"c OrElse Tag(Pos + Token.Length) = "P"c Then Return True

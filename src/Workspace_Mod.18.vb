@@ -682,7 +682,7 @@ Partial Module Workspace_Mod
         Else
             IDString = "J" & ToSTR(ObjTag)
         End If
-        If System.Text.RegularExpressions.Regex.IsMatch(LocalClosedByString, IDString & "(?![0-9])") Then
+        If ClosedByTagHasToken(LocalClosedByString, IDString) Then
             Return True
         Else
             Return False
