@@ -329,7 +329,7 @@ Partial Friend Class Tank
             GridCol = GridCol + 1
             .Col = GridCol
             .Text = "Repeat" & vbNewLine & "Transient"
-            SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+            SetGridColAlignment(LocalGrid, TextAlignEnum.CenterBottom, GridCol, 1, TextAlignEnum.CenterTop)
             .FixedAlignment(GridCol) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterTop
           End If 'Check for Transient Mode.
 
