@@ -160,12 +160,16 @@ Partial Friend Class Tank
 
             Case 125
                 If ComponentData.ShowTransientFeatures() Then
-                    ' Only conditions 0 and 1 produce a cell here. Other values append nothing.
+                    ' Only conditions 0, 1, 2 and -1 produce a cell here. Other values append nothing.
                     Select Case TransientSpecialCondition
                         Case 0
                             ClipSB.Append(vbTab & "None")
                         Case 1
                             ClipSB.Append(vbTab & "Ignore Transient")
+                        Case 2
+                            ClipSB.Append(vbTab & "Infinite Pipe")
+                        Case -1
+                            ClipSB.Append(vbTab & "N/A")
                     End Select
                 End If
             Case 126
