@@ -408,8 +408,8 @@ Partial Friend Class Tank
                 End If
             Next RecordIndex
 
-            RecordNumber = 53 'Record 53
-            ' Record 53 is handled by the scenario manager rather than compared field by field.
+            RecordNumber = 29 'Record 29
+            ' Record 29 is handled by the scenario manager rather than compared field by field.
             ' Its result is appended as returned.
             Result = ComponentData.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, DataChanged, JctTypeDataSource, ScenarioName)
             TReturnString = TReturnString & Result
