@@ -153,14 +153,16 @@ Partial Friend Class Tank
             End If
         End If
 
-        ' With the All type and parameter 1, pressure is saved twice, so the slot ends up holding
-        ' the value already converted above.
+        ' With the All type and parameter 1, pressure was already saved above, so it is not saved
+        ' again here and the slot keeps the user's value.
         If (solverValueType = solverValueTypeEnum.solverValueTypeAll Or solverValueType = solverValueTypeEnum.solverValueTypeGSC) Then
             ' Parameters other than 1 and 2 change nothing.
             Select Case GSCParameter
                 Case 1 ' pressure
                     If Not ResetFlag Then
-                        mvarStoredSurfacePressure = SurfacePressure
+                        If solverValueType <> solverValueTypeEnum.solverValueTypeAll Then
+                            mvarStoredSurfacePressure = SurfacePressure
+                        End If
                         SurfacePressure = GetSolverValueInUserUnits(solverValueTypeEnum.solverValueTypeGSC, GSCParameter)
                     Else
                         SurfacePressure = mvarStoredSurfacePressure
