@@ -497,9 +497,9 @@ Partial Friend Class Tank_Form
                 Msg.Append("Setting all pipe ").Append(ElevType).Append("s to a common value will cause previously entered pipe ").Append(ElevType).AppendLine(" information to be lost:").AppendLine()
 
                 For row As Integer = 1 To JctObj(CurrentJctIndex).NumberOfPipes()
-                    ' An empty first-row value ends the listing, so the message then shows no
-                    ' per-pipe lines.
-                    If GRD_PipeData(1, 6) = "" Then Exit For
+                    ' An empty value is skipped, so the message lists only the pipes that hold a
+                    ' value.
+                    If GRD_PipeData(row, 6) = "" Then Continue For
 
                     Msg.Append(Convert.ToChar(9)).Append("Pipe ").Append(row).Append(" ").Append(ElevType).Append(" = ").Append(GRD_PipeData(row, 6)).Append(" ").AppendLine(CMB_PipeDepthUnits.Text())
                 Next
