@@ -176,6 +176,7 @@ Partial Friend Class Tank_Form
                 Case IncludeInCostConstants.DoNotInclude
                     Me.OPT_IncludeCost_DoNotInclude.Checked = True
                 Case IncludeInCostConstants.IncludeInTotalCost
+                    Me.OPT_IncludeCost_All.Checked = True
                 Case IncludeInCostConstants.CostReportOnly
                     Me.OPT_IncludeCost_CostReportOnly.Checked = True
             End Select

@@ -5159,9 +5159,10 @@ End Enum
 
 ''' <summary>Used in Tank_Form.7.vb.</summary>
 Public Enum IncludeInCostConstants
-    DoNotInclude
-    IncludeInTotalCost
-    CostReportOnly
+    ' The values Tank_Form.9.vb:258-264 stores in OptimizeFlag: 0 not included, 3 all, 2 cost report only.
+    DoNotInclude = 0
+    IncludeInTotalCost = 3
+    CostReportOnly = 2
 End Enum
 
 ''' <summary>Used in ComponentData.8.vb.</summary>
