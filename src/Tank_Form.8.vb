@@ -554,7 +554,7 @@ Partial Class Tank_Form
         End With
     End Sub
     Private Sub TXT_Density_KeyDown(ByRef KeyCode As Integer, ByRef Shift As Integer)
-        If ComponentData.SystemData.VariableProperties = False Or ComponentData.SystemData.ConstantDensity = True And (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) Then
+        If (ComponentData.SystemData.VariableProperties = False Or ComponentData.SystemData.ConstantDensity = True) And (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) Then
             Dim msg As String = "Cannot change density because the current model is for a constant density. Variable density can be selected on the " & "Heat Transfer/Variable Fluids" & " panel in Analysis Setup."
             ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
             ' Setting KeyCode to 0 passes back that the key was rejected, since it is taken ByRef.
@@ -599,10 +599,10 @@ Partial Class Tank_Form
                 End With
 
             Case 1
-                'PUT DATA INTO FIRST TRANSIENT COLLECTION
+                'PUT DATA INTO SECOND TRANSIENT COLLECTION
                 FormJctObj.JTank.ClearAllTransientData(Index, False, 1)
                 FormJctObj.JTank(Index).ResetNumYGroups(2)
-                FormJctObj.JTank(Index).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 2, 1, 0)
+                FormJctObj.JTank(Index).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 2, 1, 0)
 
                 With FormJctObj.JTank.TransientData(Index)
                     If .NumDataPoints > 0 Then
