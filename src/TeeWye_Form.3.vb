@@ -370,6 +370,8 @@ Partial Friend Class TeeWye_Form
                 Exit Function
             End If
         End If
+        ' False above only skipped the save-state check after a confirmed number change.
+        UnloadJctData = True
 
         ' A size change only needs a redraw when the junction is selected on the workspace.
         If FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize And JctObj(CurrentJctIndex).Selected Then
