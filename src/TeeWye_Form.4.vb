@@ -544,7 +544,7 @@ Partial Friend Class TeeWye_Form
 
 		Else
 			Select Case LocX
-				Case 0 : Return 126
+				Case 0 : Return 127
 				Case 1 : Return 244
 				Case 2 : Return 127
 				Case 3 : Return 14
