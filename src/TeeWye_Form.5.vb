@@ -809,6 +809,7 @@ Partial Friend Class TeeWye_Form
 
     Private Sub LBL_Pipes_a_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBL_Pipes_a.DoubleClick
         Dim JumpToJctNumber As Integer
+        If String.IsNullOrEmpty(CMB_Pipes_a.Text) Then Exit Sub
         JumpToJctNumber = CInteger(CMB_Pipes_a.Text.Substring(1), False)
         ' Remove the P
         If JumpToJctNumber = 0 Then
@@ -822,6 +823,7 @@ Partial Friend Class TeeWye_Form
 
     Private Sub LBL_Pipes_b_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBL_Pipes_b.DoubleClick
         Dim JumpToJctNumber As Integer
+        If String.IsNullOrEmpty(CMB_Pipes_b.Text) Then Exit Sub
         JumpToJctNumber = CInteger(CMB_Pipes_b.Text.Substring(1), False)
         ' Remove the P
         If JumpToJctNumber = 0 Then
