@@ -9,6 +9,7 @@ Partial Friend Class TeeWye_Form
 
 	Private Sub LBL_Pipes_c_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBL_Pipes_c.DoubleClick
 		'Convert from PipeLabel to PipeTag.
+		If String.IsNullOrEmpty(CMB_Pipes_c.Text) Then Exit Sub
 		Dim PipeTag As String = CMB_Pipes_c.Text.Substring(1)
 		Dim PipeLable As Integer = CommonNumbers.CInteger(PipeTag, False)
 		If PipeLable = 0 Then
