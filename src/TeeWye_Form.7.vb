@@ -94,7 +94,7 @@ Partial Friend Class TeeWye_Form
                 'They are half open intervals...so if the are all together (0, 45, 90, 135, 180, 225, 270, 315) is NOT open and mathematically impossible
                 'There are within a two segments of one another (arrange so that the constraints work)
                 Dim c_array As Integer() = {c_west.Count, c_north.Count, c_east.Count, c_south.Count}
-                Dim ThisIsTheTeeForm As Boolean = OPT_Type_Wye.Checked
+                Dim ThisIsTheTeeForm As Boolean = Not OPT_Type_Wye.Checked
                 Dim c_lateral As Integer = -1
                 Dim b_ambiguous As Boolean = False
                 Dim c_total As Integer = 0
