@@ -79,12 +79,13 @@ Friend Class TempPipe
         Dim arrowCorners() As Drawing.PointF = {arrowTip, New Drawing.PointF(arrowTip.X - arrowLength * CSng(Math.Cos(angle - (Math.PI / 6))), arrowTip.Y - arrowLength * CSng(Math.Sin(angle - (Math.PI / 6)))),
                 New Drawing.PointF(arrowTip.X - arrowLength * CSng(Math.Cos(angle + (Math.PI / 6))), arrowTip.Y - arrowLength * CSng(Math.Sin(angle + (Math.PI / 6))))}
         g.FillPolygon(arrowDrawingBrush, arrowCorners)
+        arrowDrawingBrush.Dispose()
     End Sub
 
     Public Overrides Sub Paint(g As Drawing.Graphics, view As Northwoods.Go.GoView)
         If Visible Then
             MyBase.Paint(g, view)
-            Dim brush As New Drawing.SolidBrush(PenColor)
+            Using brush As New Drawing.SolidBrush(PenColor)
             Dim p As New Drawing.RectangleF
             If UsageType = TransferPipeLayout_Form.FormUsageEnum.FormUsageENumPCF Then
                 ' PCF usage needs treeList, tempObjects, both column keys and PCFObj to be set.
@@ -177,6 +178,7 @@ Friend Class TempPipe
                     End If
                 Next
             End If
+            End Using
         End If
     End Sub
 
@@ -237,7 +239,9 @@ Friend Class TempJct
                 Dim r As Drawing.RectangleF = Bounds
                 ' The junction image has no pen of its own, so selection is shown as an outline
                 ' around its bounds.
-                g.DrawRectangle(New Drawing.Pen(view.PrimarySelectionColor), r.X, r.Y, r.Width, r.Height)
+                Using selectionPen As New Drawing.Pen(view.PrimarySelectionColor)
+                    g.DrawRectangle(selectionPen, r.X, r.Y, r.Width, r.Height)
+                End Using
             End If
 
         End If
