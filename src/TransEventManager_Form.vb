@@ -113,9 +113,9 @@ Friend Class TransEventManager_Form
             ReloadSimpleEventListBox(CurrentSimpleEventIndex)
             EventMultiCondition_UCTree.ReloadMultiConditionEvents(0)
             If LST_SimpleEvents.Items.Count > 0 Then
-                ' Whatever ReloadSimpleEventListBox selected, the final selection is the last
-                ' item, and the handler call loads it into the editor.
-                Me.LST_SimpleEvents.SelectedIndex = Me.LST_SimpleEvents.Items.Count - 1
+                ' The final selection is the event chosen above, which ReloadSimpleEventListBox has
+                ' already loaded into the editor.
+                Me.LST_SimpleEvents.RENVEVIAListSetSelectedItem(CInt(CurrentSimpleEventIndex.Substring(1)), True)
                 Me.LST_SimpleEvents_SelectedIndexChanged(Nothing, Nothing)
             End If
             EventMultiCondition_UCTree.CheckIcons(EventMultiCondition_UCTree.tvw_Events.FocusedNode)
@@ -315,7 +315,10 @@ Friend Class TransEventManager_Form
     Private Sub HideSelectedSimpleEventFrame()
         ' Only the editor at index 1 is removed. The Update button at index 0 stays in the panel.
         If FRM_SelectedSimpleEvent.Controls.Count > 1 Then
+            Dim OldControl As TransEvent_UC = DirectCast(FRM_SelectedSimpleEvent.Controls(1), TransEvent_UC)
             FRM_SelectedSimpleEvent.Controls.RemoveAt(1)
+            RemoveHandler OldControl.Changed, AddressOf SimpleEventChanged
+            OldControl.Dispose()
         End If
         FRM_SelectedSimpleEvent.Enabled = False
     End Sub
@@ -328,7 +331,10 @@ Friend Class TransEventManager_Form
         FRM_SelectedSimpleEvent.Enabled = True
 
         If FRM_SelectedSimpleEvent.Controls.Count > 1 Then
+            Dim OldControl As TransEvent_UC = DirectCast(FRM_SelectedSimpleEvent.Controls(1), TransEvent_UC)
             FRM_SelectedSimpleEvent.Controls.RemoveAt(1)
+            RemoveHandler OldControl.Changed, AddressOf SimpleEventChanged
+            OldControl.Dispose()
         End If
 
         Dim TransEvent_Control As New TransEvent_UC(SelectedEvent)
@@ -421,6 +427,7 @@ Friend Class TransEventManager_Form
                 Exit Do
             End If
         Loop
+        GetTextForm.Dispose()
     End Sub
 
     Private Sub BTN_DeleteMultiConditionEvent_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_DeleteMultiConditionEvent.Click
@@ -522,6 +529,7 @@ Friend Class TransEventManager_Form
                 Exit Do
             End If
         Loop
+        GetTextForm.Dispose()
     End Sub
 
     Private Sub BTN_DupeMultiEvent_Click(sender As Object, e As EventArgs) Handles BTN_DupeMultiEvent.Click
@@ -543,6 +551,7 @@ Friend Class TransEventManager_Form
                 Exit Do
             End If
         Loop
+        GetTextForm.Dispose()
     End Sub
 
     Private Sub BTN_Help_Click(sender As Object, e As EventArgs) Handles BTN_Help.Click
