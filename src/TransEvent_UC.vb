@@ -578,13 +578,17 @@ Partial Friend Class TransEvent_UC
         If CMB_EventOperator.SelectedIndex <> 2 Then
             If CMB_EventOperator.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator.RENVEVIAList(2).Value = 2 Then
                 'remove equal to from combo
+                Dim selIndex As Integer = CMB_EventOperator.SelectedIndex
                 CMB_EventOperator.RENVEVIAList.Remove(CMB_EventOperator.RENVEVIAList(2))
+                CMB_EventOperator.BindEnd()  'Reload combobox with new values
                 ' Selections past the removed entry shift down by one to keep the same item, e.g.
                 ' index 3 becomes 2. Setting the index fires this handler again, but index 2 no
                 ' longer holds Equal To, so nothing more is removed. The change is also reported
                 ' through Changed unless loading.
-                If CMB_EventOperator.SelectedIndex > 2 Then
-                    CMB_EventOperator.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator.SelectedIndex = selIndex
                 End If
             End If
         End If
