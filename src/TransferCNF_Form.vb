@@ -46,8 +46,8 @@ Friend Class TransferCNF_Form
         FileClose(FileHandle)
     End Sub
     Public Sub CheckBounds(pt As PointF)
-        If pt.X > FORMWorkspace.DiagramWS.Bounds.X Then FORMWorkspace.DiagramWS.SetBounds(0, 0, CInt(pt.X + 0.1 * pt.X), FORMWorkspace.DiagramWS.Bounds.Y)
-        If pt.Y > FORMWorkspace.DiagramWS.Bounds.Y Then FORMWorkspace.DiagramWS.SetBounds(0, 0, FORMWorkspace.DiagramWS.Bounds.X, CInt(pt.Y + 0.1 * pt.Y))
+        If pt.X > FORMWorkspace.DiagramWS.Bounds.Width Then FORMWorkspace.DiagramWS.SetBounds(0, 0, CInt(pt.X + 0.1 * pt.X), FORMWorkspace.DiagramWS.Bounds.Height)
+        If pt.Y > FORMWorkspace.DiagramWS.Bounds.Height Then FORMWorkspace.DiagramWS.SetBounds(0, 0, FORMWorkspace.DiagramWS.Bounds.Width, CInt(pt.Y + 0.1 * pt.Y))
     End Sub
     Sub GrdCNFObjectsSetup()
         Dim CCount As Integer
@@ -64,7 +64,7 @@ Friend Class TransferCNF_Form
                 .ColAlignment(CCount) = AlignmentSettings.flexAlignLeftCenter
             Next
             .ColHidden(grdCNFObjectColEnum.CNFObjectPoints) = True
-            .AutoSizeCols(0, grdCNFObjectColEnum.CNFObjectMax, 20)
+            .AutoSizeCols(0, grdCNFObjectColEnum.CNFObjectMax - 1, 20)
         End With
     End Sub
     ''' <summary>
