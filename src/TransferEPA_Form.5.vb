@@ -32,8 +32,8 @@ Partial Friend Class TransferEPA_Form
 
         ''' <summary>
         ''' file is a number from an open file. timeInfo and options must be set before this
-        ''' runs, because their members are read without a check. Numbers are joined with &amp;,
-        ''' so they are written using the current culture's format.
+        ''' runs, because their members are read without a check. Numbers are joined with &amp;
+        ''' through CDecimalWrite, so they are written with "." as the decimal mark.
         ''' </summary>
         Public Sub PrintExportFile(ByVal file As Integer)
             Dim i As Integer
@@ -49,7 +49,7 @@ Partial Friend Class TransferEPA_Form
                 If Not jct Is Nothing Then
                     ' The Pattern column is left empty. Text after ';' is a comment in this
                     ' format, so the name is carried along without being read as data.
-                    Print(file, " " & jct.Number & vbTab & jct.Elevation & vbTab & jct.BaseDemand & vbTab & vbTab & ";" & jct.Name & vbCrLf)
+                    Print(file, " " & jct.Number & vbTab & CDecimalWrite(jct.Elevation) & vbTab & CDecimalWrite(jct.BaseDemand) & vbTab & vbTab & ";" & jct.Name & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -59,7 +59,7 @@ Partial Friend Class TransferEPA_Form
             Print(file, ";ID" & vbTab & "Head" & vbTab & "Pattern" & vbCrLf)
             For Each reservoir In reservoirs
                 If Not reservoir Is Nothing Then
-                    Print(file, " " & reservoir.Number & vbTab & reservoir.Head & vbTab & ";" & vbCrLf)
+                    Print(file, " " & reservoir.Number & vbTab & CDecimalWrite(reservoir.Head) & vbTab & ";" & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -71,9 +71,9 @@ Partial Friend Class TransferEPA_Form
                     ' MinVol is always written as 0. Without a curve the VolCurve column stays
                     ' empty, so the line keeps the same number of fields.
                     If t.CurveID.Length = 0 Then
-                        Print(file, " " & t.Number & vbTab & t.BottomElevation & vbTab & t.InitWaterLvl & vbTab & t.MinWaterLvl & vbTab & t.MaxWaterLvl & vbTab & Math.Round(t.Diameter, 2) & vbTab & 0 & vbTab & vbTab & ";" & vbCrLf)
+                        Print(file, " " & t.Number & vbTab & CDecimalWrite(t.BottomElevation) & vbTab & CDecimalWrite(t.InitWaterLvl) & vbTab & CDecimalWrite(t.MinWaterLvl) & vbTab & CDecimalWrite(t.MaxWaterLvl) & vbTab & CDecimalWrite(Math.Round(t.Diameter, 2)) & vbTab & 0 & vbTab & vbTab & ";" & vbCrLf)
                     Else
-                        Print(file, " " & t.Number & vbTab & t.BottomElevation & vbTab & t.InitWaterLvl & vbTab & t.MinWaterLvl & vbTab & t.MaxWaterLvl & vbTab & Math.Round(t.Diameter, 2) & vbTab & 0 & vbTab & t.CurveID & vbTab & ";" & vbCrLf)
+                        Print(file, " " & t.Number & vbTab & CDecimalWrite(t.BottomElevation) & vbTab & CDecimalWrite(t.InitWaterLvl) & vbTab & CDecimalWrite(t.MinWaterLvl) & vbTab & CDecimalWrite(t.MaxWaterLvl) & vbTab & CDecimalWrite(Math.Round(t.Diameter, 2)) & vbTab & 0 & vbTab & t.CurveID & vbTab & ";" & vbCrLf)
                     End If
                 End If
             Next
@@ -85,7 +85,7 @@ Partial Friend Class TransferEPA_Form
                 If Not p Is Nothing Then
                     ' Diameter and roughness are rounded to 5 places, e.g. 12.3456789 becomes
                     ' 12.34568. The tank diameter above is rounded to 2 places.
-                    Print(file, " " & p.Number & vbTab & p.UpstreamNumber & vbTab & p.DownstreamNumber & vbTab & p.Length & vbTab & Math.Round(p.Diameter, 5) & "        " & vbTab & Math.Round(p.Roughness, 5) & " " & vbTab & p.MinorLoss & "       " & vbTab & p.Status.ToString & vbTab & ";" & vbCrLf)
+                    Print(file, " " & p.Number & vbTab & p.UpstreamNumber & vbTab & p.DownstreamNumber & vbTab & CDecimalWrite(p.Length) & vbTab & CDecimalWrite(Math.Round(p.Diameter, 5)) & "        " & vbTab & CDecimalWrite(Math.Round(p.Roughness, 5)) & " " & vbTab & CDecimalWrite(p.MinorLoss) & "       " & vbTab & p.Status.ToString & vbTab & ";" & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -109,7 +109,7 @@ Partial Friend Class TransferEPA_Form
             Print(file, ";ID" & vbTab & "Node1" & vbTab & "Node2" & vbTab & "Diameter" & vbTab & "Valve Type" & vbTab & "Valve Setting" & vbCrLf)
             For Each v In valves
                 If Not v Is Nothing Then
-                    Print(file, " " & v.Number & vbTab & v.StartNode & vbTab & v.EndNode & vbTab & v.Diameter & vbTab & v.ValveType.ToString & vbTab & v.ValveSetting & vbTab & ";" & vbCrLf)
+                    Print(file, " " & v.Number & vbTab & v.StartNode & vbTab & v.EndNode & vbTab & CDecimalWrite(v.Diameter) & vbTab & v.ValveType.ToString & vbTab & CDecimalWrite(v.ValveSetting) & vbTab & ";" & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -126,9 +126,9 @@ Partial Friend Class TransferEPA_Form
                         ' or below it is dropped, leaving X alone on the line.
                         If c.XValues(i) > GetSpecialOutputFlags(0, True) Then
                             If c.YValues(i) > GetSpecialOutputFlags(0, True) Then
-                                Print(file, c.CurveID & vbTab & c.XValues(i) & vbTab & c.YValues(i) & vbCrLf)
+                                Print(file, c.CurveID & vbTab & CDecimalWrite(c.XValues(i)) & vbTab & CDecimalWrite(c.YValues(i)) & vbCrLf)
                             Else
-                                Print(file, c.CurveID & vbTab & c.XValues(i) & vbCrLf)
+                                Print(file, c.CurveID & vbTab & CDecimalWrite(c.XValues(i)) & vbCrLf)
                             End If
                         End If
                     Next
@@ -140,7 +140,7 @@ Partial Friend Class TransferEPA_Form
             Print(file, ";ID" & vbTab & "Flow Coefficient" & vbCrLf)
             For Each ee In emitters
                 If Not ee Is Nothing Then
-                    Print(file, " " & ee.Number & vbTab & ee.FlowCoefficient & vbTab & ";" & vbCrLf)
+                    Print(file, " " & ee.Number & vbTab & CDecimalWrite(ee.FlowCoefficient) & vbTab & ";" & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -160,27 +160,27 @@ Partial Friend Class TransferEPA_Form
             Print(file, "[OPTIONS]" & vbCrLf)
             Print(file, "Units            " & vbTab & options.Units & vbCrLf)
             Print(file, "Headloss         " & vbTab & options.HeadLossModel & vbCrLf)
-            Print(file, "Specific Gravity " & vbTab & options.SysSpecGrav & vbCrLf)
-            Print(file, "Viscosity        " & vbTab & options.SysViscosity & vbCrLf)
+            Print(file, "Specific Gravity " & vbTab & CDecimalWrite(options.SysSpecGrav) & vbCrLf)
+            Print(file, "Viscosity        " & vbTab & CDecimalWrite(options.SysViscosity) & vbCrLf)
             Print(file, "Trials           " & vbTab & options.Trials & vbCrLf)
-            Print(file, "Accuracy         " & vbTab & options.Accuracy & vbCrLf)
+            Print(file, "Accuracy         " & vbTab & CDecimalWrite(options.Accuracy) & vbCrLf)
             Print(file, "CHECKFREQ        " & vbTab & options.CheckFrequency & vbCrLf)
             Print(file, "MAXCHECK         " & vbTab & options.MaxCheck & vbCrLf)
             Print(file, "DAMPLIMIT        " & vbTab & options.DampLimit & vbCrLf)
             Print(file, "Unbalanced       " & vbTab & options.ActionIfUnbalanced & vbCrLf)
             Print(file, "Pattern          " & vbTab & options.Pattern & vbCrLf)
-            Print(file, "Demand Multiplier" & vbTab & options.DemandMult & vbCrLf)
-            Print(file, "Emitter Exponent " & vbTab & options.EmitterExp & vbCrLf)
+            Print(file, "Demand Multiplier" & vbTab & CDecimalWrite(options.DemandMult) & vbCrLf)
+            Print(file, "Emitter Exponent " & vbTab & CDecimalWrite(options.EmitterExp) & vbCrLf)
             Print(file, "Quality          " & vbTab & options.Quality & vbCrLf)
-            Print(file, "Diffusivity      " & vbTab & options.Diffusivity & vbCrLf)
-            Print(file, "Tolerance        " & vbTab & options.Tolerance & vbCrLf)
+            Print(file, "Diffusivity      " & vbTab & CDecimalWrite(options.Diffusivity) & vbCrLf)
+            Print(file, "Tolerance        " & vbTab & CDecimalWrite(options.Tolerance) & vbCrLf)
             Print(file, vbCrLf)
             'Print Coordinates
             Print(file, "[COORDINATES]" & vbCrLf)
             Print(file, ";Node" & vbTab & "X-Coord" & vbTab & "Y-Coord" & vbCrLf)
             For Each c In coord
                 If Not c Is Nothing Then
-                    Print(file, " " & c.Number & vbTab & c.X & vbTab & c.Y & vbCrLf)
+                    Print(file, " " & c.Number & vbTab & CDecimalWrite(c.X) & vbTab & CDecimalWrite(c.Y) & vbCrLf)
                 End If
             Next
             'Print Vertices
@@ -189,7 +189,7 @@ Partial Friend Class TransferEPA_Form
             Print(file, ";Link ID" & vbTab & "X-Coord" & vbTab & "Y-Coord" & vbCrLf)
             For Each v In vertices
                 If Not v Is Nothing Then
-                    Print(file, " " & v.Number & vbTab & v.X & vbTab & v.Y & vbCrLf)
+                    Print(file, " " & v.Number & vbTab & CDecimalWrite(v.X) & vbTab & CDecimalWrite(v.Y) & vbCrLf)
                 End If
             Next
             'Print Labels
@@ -200,7 +200,7 @@ Partial Friend Class TransferEPA_Form
                 If Not v Is Nothing Then
                     ' The text is wrapped in double quotes (character 34) so that a label with
                     ' spaces stays one field.
-                    Print(file, v.X & vbTab & v.Y & vbTab & Convert.ToChar(34) & v.Text & Convert.ToChar(34) & vbCrLf)
+                    Print(file, CDecimalWrite(v.X) & vbTab & CDecimalWrite(v.Y) & vbTab & Convert.ToChar(34) & v.Text & Convert.ToChar(34) & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -326,7 +326,7 @@ Partial Friend Class TransferEPA_Form
             ' coord(3).Name is queued as the node that stays.
             For i = 1 To coord.Length - 1 'to be consistent with EPA, arrays start at 1.
                 For j = i + 1 To coord.Length - 1
-                    If coord(j).X = coord(i).X And coord(j).Y = coord(i).Y And j <> i Then
+                    If coord(j).X = coord(i).X And coord(j).Y = coord(i).Y And j <> i And Not myOverlaidNodeIdx.Contains(coord(j)) Then
                         myOverlaidNodeIdx.Enqueue(coord(j))
                         myLinkIDs.Enqueue(coord(i).Name)
                     End If
@@ -336,6 +336,7 @@ Partial Friend Class TransferEPA_Form
             'Check for links from upstream and downstream. Set the correct number
             For Each myOverlaidNode In myOverlaidNodeIdx
                 Dim pipeIDX As Integer = -1
+                Dim linkJct As EPA_Jct = FindJctFromNameInFile(myLinkIDs.Dequeue)
                 pipeIDX = FindPipeFromUpstreamName(myOverlaidNode.Name)
                 If pipeIDX <> -1 Then
                     up_down = "up"
@@ -343,10 +344,11 @@ Partial Friend Class TransferEPA_Form
                     pipeIDX = FindPipeFromDownstreamName(myOverlaidNode.Name)
                     up_down = "down"
                 End If
+                If pipeIDX = -1 OrElse linkJct Is Nothing Then Continue For
                 If up_down = "up" Then
-                    pipes(pipeIDX).UpstreamNumber = FindJctFromNameInFile(myLinkIDs.Dequeue).Number
+                    pipes(pipeIDX).UpstreamNumber = linkJct.Number
                 Else
-                    pipes(pipeIDX).DownstreamNumber = FindJctFromNameInFile(myLinkIDs.Dequeue).Number
+                    pipes(pipeIDX).DownstreamNumber = linkJct.Number
                 End If
                 ' The common list stores this node as "Branch " plus its name, which
                 ' RemoveCommonJctUsingName adds back when matching.
@@ -405,7 +407,9 @@ Partial Friend Class TransferEPA_Form
             Next i
 
             'Remove the last coordinate node
-            ReDim Preserve coord(coord.Length - 2)
+            If foundIDX >= 0 Then
+                ReDim Preserve coord(coord.Length - 2)
+            End If
 
         End Sub
 
