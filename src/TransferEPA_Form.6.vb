@@ -170,7 +170,7 @@ Partial Friend Class TransferEPA_Form
         '//Searches through Y coordinate of each element in Coord, stores largest coordinates value and returns it
         Friend ReadOnly Property GetMaxY()
             Get
-                Dim baseY As Double = 0.0
+                Dim baseY As Double = If(coord.Length > 1, coord(1).Y, 0.0)
                 For Each c In coord
                     If Not c Is Nothing Then
                         If c.Y > baseY Then
@@ -394,6 +394,7 @@ Partial Friend Class TransferEPA_Form
             Dim posY As Boolean = False
             xUnits = volumeCurve.XUnits
             Dim yUnits = volumeCurve.YUnits(1)
+            Dim newindex As Integer = 1
             For index = 1 To volumeCurve.NumDataPoints
                 xVal = volumeCurve.XValue(index)
                 yVal = volumeCurve.YValue(index, 1)
@@ -403,14 +404,15 @@ Partial Friend Class TransferEPA_Form
                 posY = yVal > GetSpecialOutputFlags(0, True)
 
                 If posX And posY Then
-                    If index - 1 Then
+                    If newindex - 1 Then
                         curves(UBound(curves)).addPair()
                     End If
                     ' Depth is scaled by the Convert_To_Feet factor for the dataset's X units, and
                     ' volume by the Convert_To_Feet_Cubed factor for its first Y units.
                     xVal = xVal * Convert_To_Feet(xUnits)
                     yVal = yVal * Convert_To_Feet_Cubed(yUnits)
-                    curves(UBound(curves)).setPair(index - 1, xVal, yVal)
+                    curves(UBound(curves)).setPair(newindex - 1, xVal, yVal)
+                    newindex += 1
                 End If
             Next
         End Sub
