@@ -494,15 +494,15 @@ Partial Friend Class TransferPipeLayout_Form
             End If
         ElseIf parts.Length = 3 And keyparts.Length = 3 Then
             If Math.Abs(Int(parts(1)) - Int(keyparts(1))) <= cutoff AndAlso
-                Math.Abs(Int(parts(2)) - keyparts(2)) <= cutoff Then
+                Math.Abs(Int(parts(2)) - Int(keyparts(2))) <= cutoff Then
                 Return True
             Else
                 Return False
             End If
         ElseIf parts.Length = 4 And keyparts.Length = 4 Then
             If Math.Abs(Int(parts(1)) - Int(keyparts(1))) <= cutoff AndAlso
-                Math.Abs(Int(parts(2)) - keyparts(2)) <= cutoff AndAlso
-                Math.Abs(Int(parts(3)) - keyparts(3)) <= cutoff Then
+                Math.Abs(Int(parts(2)) - Int(keyparts(2))) <= cutoff AndAlso
+                Math.Abs(Int(parts(3)) - Int(keyparts(3))) <= cutoff Then
                 Return True
             Else
                 Return False
