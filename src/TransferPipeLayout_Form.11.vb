@@ -283,8 +283,8 @@ Partial Friend Class TransferPipeLayout_Form
             ' filters say.
             If pcfObj.PCFPoints.Count = 0 Then make = False
             ' Ignored objects are listed only while Show Ignored is checked.
-            If pcfObj.PCFObjectType = PCFObjectTypeEnum.None Then make = chkShowIgnored.Checked
-            If pcfObj.PCFOriginalType.ToUpper = "BEND" And chk_ImportBendsAsPipes.Checked = True Then make = chkShowIgnored.Checked
+            If pcfObj.PCFObjectType = PCFObjectTypeEnum.None Then make = make And chkShowIgnored.Checked
+            If pcfObj.PCFOriginalType.ToUpper = "BEND" And chk_ImportBendsAsPipes.Checked = True Then make = make And chkShowIgnored.Checked
             grdPCFObjects.RowHidden(i) = Not make
         Next
 
@@ -325,6 +325,7 @@ Partial Friend Class TransferPipeLayout_Form
         For Each item In lstProperties.Items
             s += item
         Next
+        If String.IsNullOrEmpty(s) Then Exit Sub
         Clipboard.SetText(s)
 
         ShowMessage("Information copied to clipboard.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
