@@ -495,7 +495,11 @@ SKIP:
         CMB_FrictionType.SelectedIndex = CMB_FrictionType.RENVEVIAListGetIndex(CInt(PCFObjs.PipingSpecs(CType(CMB_PipeSpec.SelectedItem, String)).RoughnessType))
         If CMB_FrictionType.RENVEVIAListSelectedNameText = "" Then CMB_FrictionType.SelectedIndex = 0
 
-        Units_Mod.Load_Diameter_Units(CMB_FrictionUnits)
+        If CMB_FrictionType.RENVEVIAListSelectedValue = 10 Then
+            Load_Resistance_Units(CMB_FrictionUnits)
+        Else
+            Units_Mod.Load_Diameter_Units(CMB_FrictionUnits)
+        End If
 
 
         Change_ComboBox_ListIndex(CMB_FrictionUnits, PCFObjs.PipingSpecs(CType(CMB_PipeSpec.SelectedItem, String)).RoughnessUnits, False, False, False)
