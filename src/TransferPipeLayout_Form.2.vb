@@ -93,6 +93,15 @@ Partial Friend Class TransferPipeLayout_Form
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            If disposing Then
+                brName.Dispose()
+                brData.Dispose()
+                brIcon.Dispose()
+                brNum.Dispose()
+                brSelect.Dispose()
+                brHiLite.Dispose()
+                brHiLiteText.Dispose()
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try
