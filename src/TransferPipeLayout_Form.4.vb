@@ -289,9 +289,9 @@ Partial Friend Class TransferPipeLayout_Form
                     dialog.Multiselect = False
             End Select
 
-            ' The list is reset before the dialog opens, so a cancelled dialog leaves it empty and
-            ' ParseFile below still runs.
-            SelectedFiles = New List(Of String)
+            ' The list is kept when the dialog is cancelled, so ParseFile below runs on the
+            ' previous selection.
+            If SelectedFiles Is Nothing Then SelectedFiles = New List(Of String)
 
             If dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
 
