@@ -52,7 +52,7 @@ Partial Friend Class TransferPipeLayout_Form
             ' and overrides.
             If LastFile = FileName Then
                 'Same File being read in
-                For Idx As Integer = 2 To grdPCFObjects.Rows - 1
+                For Idx As Integer = 1 To grdPCFObjects.Rows - 1
                     Dim PCFObj As PCFObject = CType(grdPCFObjects.RowData(Idx), PCFObject)
                     ' An override of -1 means no override. Only real overrides are saved.
                     If PCFObj.PCFObjectTypeOverride <> CType(-1, JunctionTypeEnum) Then
@@ -167,7 +167,7 @@ Partial Friend Class TransferPipeLayout_Form
             txtMaxPipe.Text = CStr(PCFObjs.CalcPipeLengthMax * Convert_To_Feet(UnitString) * Convert_From_Feet(CMB_ImportLengthUnits.Text))
             txtIgnoredPipeCount.Text = CStr(PCFObjs.CalcIgnoredPipeCount)
             txtScale.Text = FormatNumber(PCFObjs.CalcScaleNumber, 2)
-            lblMinMaxPipeUnits.Text = UnitString
+            lblMinMaxPipeUnits.Text = CMB_ImportLengthUnits.Text
             lblSmallestPipeLengthUnits.Text = CMB_ImportLengthUnits.Text
             lblSmallestPipeDiameterUnits.Text = CMB_ImportDiameterUnits.Text
             If chkCombinePipes.Checked = True Then
@@ -239,6 +239,7 @@ Partial Friend Class TransferPipeLayout_Form
             Next
 
             For Each Idx As Integer In SavedChanges.Keys
+                If Idx > grdPCFObjects.Rows - 1 Then Continue For
                 Dim PCFObj As PCFObject = CType(grdPCFObjects.RowData(Idx), PCFObject)
                 PCFObj.PCFObjectTypeOverride = SavedChanges.Item(Idx)
                 Dim Changed As String = ""
@@ -367,6 +368,7 @@ Partial Friend Class TransferPipeLayout_Form
         Next
 
         'Set opening direction
+        RemoveHandler CType(cmGrd.Items(0), ToolStripMenuItem).DropDownOpening, AddressOf SetContextMenuDropdownDirection
         AddHandler CType(cmGrd.Items(0), ToolStripMenuItem).DropDownOpening, AddressOf SetContextMenuDropdownDirection
 
         'Get Candidates For Convert Context Menu
@@ -444,11 +446,11 @@ Partial Friend Class TransferPipeLayout_Form
         If tt.HasDropDownItems = False Then Exit Sub
 
         Dim ttBounds As Rectangle = tt.Bounds
-        Dim ddEndPoint As Integer = ttBounds.Right + tt.DropDown.Width + 10
+        Dim ddEndPoint As Integer = tt.Owner.PointToScreen(New Point(ttBounds.Right, ttBounds.Top)).X + tt.DropDown.Width + 10
         ttBounds = tt.Bounds
-        Dim sBounds As Rectangle = Screen.FromPoint(ttBounds.Location).Bounds
+        Dim sBounds As Rectangle = Screen.FromPoint(tt.Owner.PointToScreen(ttBounds.Location)).Bounds
 
-        If ddEndPoint > sBounds.X Then
+        If ddEndPoint > sBounds.Right Then
             tt.DropDownDirection = ToolStripDropDownDirection.Left
         Else
             tt.DropDownDirection = ToolStripDropDownDirection.Right
