@@ -152,7 +152,7 @@ Partial Friend Class TransferPipeLayout_Form
             Case PCFObjectTypeEnum.Reducer : Return "Area Change"
             Case PCFObjectTypeEnum.Tee : Return "Tee"
             Case PCFObjectTypeEnum.Valve : Return "Valve"
-            Case PCFObjectTypeEnum.AssignedPressure : Return "Assigned Flow"
+            Case PCFObjectTypeEnum.AssignedPressure : Return "Assigned Pressure"
             Case PCFObjectTypeEnum.CheckValve : Return "Check Valve"
             Case PCFObjectTypeEnum.ControlValve : Return "Control Valve"
             Case PCFObjectTypeEnum.DeadEnd : Return "Dead End"
@@ -205,8 +205,8 @@ Partial Friend Class TransferPipeLayout_Form
 
     Public Sub CheckBounds(ByVal pt As PointF)
         ' Each axis grows to 110% of the point's coordinate; for example, X 500 gives 550.
-        If pt.X > FORMWorkspace.DiagramWS.Bounds.X Then FORMWorkspace.DiagramWS.SetBounds(0, 0, CInt(pt.X + 0.1 * pt.X), FORMWorkspace.DiagramWS.Bounds.Y)
-        If pt.Y > FORMWorkspace.DiagramWS.Bounds.Y Then FORMWorkspace.DiagramWS.SetBounds(0, 0, FORMWorkspace.DiagramWS.Bounds.X, CInt(pt.Y + 0.1 * pt.Y))
+        If pt.X > FORMWorkspace.DiagramWS.Bounds.Width Then FORMWorkspace.DiagramWS.SetBounds(0, 0, CInt(pt.X + 0.1 * pt.X), FORMWorkspace.DiagramWS.Bounds.Height)
+        If pt.Y > FORMWorkspace.DiagramWS.Bounds.Height Then FORMWorkspace.DiagramWS.SetBounds(0, 0, FORMWorkspace.DiagramWS.Bounds.Width, CInt(pt.Y + 0.1 * pt.Y))
     End Sub
 
     Public Sub GrdPCFObjectsSetup()
