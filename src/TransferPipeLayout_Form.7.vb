@@ -275,6 +275,7 @@ Partial Friend Class TransferPipeLayout_Form
                     Flange.PCFMisc = pipe.PCFMisc & "Index Object not found: FlangeIndex" & Chr(13) & Chr(10)
                 End If
 
+                Flange.PCFObjectLink = pipe
                 PCFBends.Add(Flange)
             End If
 
@@ -285,7 +286,7 @@ Partial Friend Class TransferPipeLayout_Form
                 pipe.PCFMisc += "Expansion Joint -----------------------------------------" & Chr(13) & Chr(10)
                 If CNF.ExpansionJoints.Count >= Element.ExpansionJointIndex Then
                     pipe.PCFMisc += CNF.ExpansionJoints(Element.ExpansionJointIndex - 1).ToString & Chr(13) & Chr(10)
-                    pipe.PCFFromNode = CInt(Element.ToNode)
+                    pipe.PCFFromNode = CInt(Element.FromNode)
                 Else
                     pipe.PCFMisc += "Index Object not found: ExpansionJointIndex" & Chr(13) & Chr(10)
                 End If
@@ -403,7 +404,7 @@ Partial Friend Class TransferPipeLayout_Form
                     For Each candidate As PCFObject In PCFObjs
                         If candidate.PCFToNode = point Then
                             ot = candidate
-                            intersection1.PCFPoints.Add(New PCFPoint("CENTRE-POINT", ot.PCFPoints.Item(1).X, ot.PCFPoints.Item(1).Y, ot.PCFPoints.Item(1).Z, 0.0, CStr(ot.PCFFromNode))) 'set to point 2
+                            intersection1.PCFPoints.Add(New PCFPoint("CENTRE-POINT", ot.PCFPoints.Item(1).X, ot.PCFPoints.Item(1).Y, ot.PCFPoints.Item(1).Z, 0.0, CStr(ot.PCFToNode))) 'set to point 2
                             intersection1.PCFMisc = intersection.ToString
 
                             intersection1.PCFFromNode = ot.PCFToNode
