@@ -127,7 +127,7 @@ Partial Friend Class TransferPipeLayout_Form
     ''' </summary>
     Private Function GetBendLossStringAngle(LocalAngle As Single) As String
         Select Case LocalAngle
-            Case 90
+            Case 0
                 Return "001"
             Case 15
                 Return "002"
