@@ -146,7 +146,7 @@ Partial Friend Class TransferPipeLayout_Form
                                         Case "LPS" : thisnode.JFlowKnown.FlowUnits = "liter/sec"
                                         Case "LPM" : thisnode.JFlowKnown.FlowUnits = "liter/min"
                                         Case "MLD" : thisnode.JFlowKnown.Flow = thisnode.JFlowKnown.Flow * 1000000 / 24 : thisnode.JFlowKnown.FlowUnits = "liter/hr"
-                                        Case "CMH" : thisnode.JFlowKnown.FlowUnits = "m3/day"
+                                        Case "CMH" : thisnode.JFlowKnown.FlowUnits = "m3/hr"
                                     End Select
                                 Else
                                     If pObj.EPAJct.jct.BaseDemand <> 0 Then
@@ -163,7 +163,7 @@ Partial Friend Class TransferPipeLayout_Form
                                             Case "LPS" : thisnode.JBranch.BoundaryFlowUnits = "liter/sec"   'SI
                                             Case "LPM" : thisnode.JBranch.BoundaryFlowUnits = "liter/min"   'SI
                                             Case "MLD" : thisnode.JBranch.BoundaryFlow = thisnode.JBranch.BoundaryFlow * 1000000 / 24 : thisnode.JBranch.BoundaryFlowUnits = "liter/hr" 'SI
-                                            Case "CMH" : thisnode.JBranch.BoundaryFlowUnits = "m3/day"
+                                            Case "CMH" : thisnode.JBranch.BoundaryFlowUnits = "m3/hr"
                                         End Select
                                     End If
                                 End If
@@ -199,7 +199,7 @@ Partial Friend Class TransferPipeLayout_Form
                                     Case "LPS" : thisnode.JPump.FlowUnits = "liter/sec"   'SI
                                     Case "LPM" : thisnode.JPump.FlowUnits = "liter/min"    'SI
                                     Case "MLD" : thisnode.JPump.FlowUnits = If(model_units = EPA_UnitType.Imperial, "gal/min", "m3/hr") 'SI
-                                    Case "CMH" : thisnode.JPump.FlowUnits = "cm3/hr" 'SI
+                                    Case "CMH" : thisnode.JPump.FlowUnits = "m3/hr" 'SI
                                 End Select
 
                                 Dim RawDataFileName As String
@@ -345,7 +345,7 @@ Partial Friend Class TransferPipeLayout_Form
                                 Case "LPS" : thisnode.JSpray.FlowUnits = "liter/sec"   'SI
                                 Case "LPM" : thisnode.JSpray.FlowUnits = "liter/min"   'SI
                                 Case "MLD" : 'Not supported
-                                Case "CMH" : thisnode.JSpray.FlowUnits = "cm3/hr" 'SI
+                                Case "CMH" : thisnode.JSpray.FlowUnits = "m3/hr" 'SI
                             End Select
 
                             ' The exit is set to zero gauge pressure in the model's unit system.
