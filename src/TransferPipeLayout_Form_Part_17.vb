@@ -164,7 +164,7 @@ Partial Class TransferPipeLayout_Form
                 objB = pObj
                 Select Case EpaJct(J1).Type
                     Case EPANetFile.EPA_JunctionTypes.Jct
-                        If EpaJct(J1).Name <> "Heat Exchanger" Then
+                        If jctType <> JunctionTypeEnum.HEAT_EXCH Then
                             objB.PropElevationIn = EpaJct(J1).jct.Elevation
                             ' Any unit type other than Imperial is treated as metric.
                             If EPA_Unit = EPA_UnitType.Imperial Then
@@ -353,6 +353,10 @@ Partial Class TransferPipeLayout_Form
 
             Next
 
+            If JunctionErrorMessages.Count > 0 Then
+                msg = String.Join(vbCrLf, JunctionErrorMessages)
+                ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
+            End If
 
         Catch ex As Exception
             ShowMessage(ex, Me, "")
