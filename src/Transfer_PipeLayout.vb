@@ -301,6 +301,7 @@ Friend Class TempGroup : Inherits GoTextNode
         p.DashStyle = Drawing2D.DashStyle.Dot
         ' A dotted frame is drawn 4 units outside the node bounds on every side.
         g.DrawRectangle(p, Position.X - 4, Position.Y - 4, r.Width + 8, r.Height + 8)
+        p.Dispose()
 
     End Sub
 
