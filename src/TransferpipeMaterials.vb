@@ -123,18 +123,18 @@ Friend Class TransferpipeMaterials
                     ' IN~".
                     txtCode = Format(PCFObj.PropDiameter, "0.00") & " " & PCFObj.PropDiameterUnits
 
-                    If txtCode <> "0.00" Then
+                    If Format(PCFObj.PropDiameter, "0.00") <> "0.00" Then
                         If ItemCodes.ContainsKey(txtCode & "~") Then
                         Else
                             ItemCodes.Add(txtCode & "~", New List(Of PCFObject))
                         End If
                         ItemCodes(txtCode & "~").Add(PCFObj)
                     Else
-                        If ItemCodes.ContainsKey("(None)") Then
+                        If ItemCodes.ContainsKey("(None)~") Then
                         Else
-                            ItemCodes.Add("(None)" & txtDescrip, New List(Of PCFObject))
+                            ItemCodes.Add("(None)~" & txtDescrip, New List(Of PCFObject))
                         End If
-                        ItemCodes("(None)").Add(PCFObj)
+                        ItemCodes("(None)~").Add(PCFObj)
                     End If
                 End If
             Next
@@ -240,11 +240,11 @@ Friend Class TransferpipeMaterials
                     'Load the integrated RENVEVIA type list
                     e.Node.SetValue(clRENVEVIASize, cb_Size.Items(0))
                     tSIndex = Load_User_PipeTypes(MaterialKeys(CStr(e.Value)), nSIndex)
-                    e.Node.SetValue(clRENVEVIAType, cb_type.Items(0))
+                    e.Node.SetValue(clRENVEVIAType, If(tSIndex = -1, "", cb_type.Items(0)))
                     For Each N As TreeListNode In e.Node.Nodes
                         N.SetValue(clRENVEVIAMaterial, e.Value)
                         N.SetValue(clRENVEVIASize, cb_Size.Items(0))
-                        N.SetValue(clRENVEVIAType, cb_type.Items(0))
+                        N.SetValue(clRENVEVIAType, If(tSIndex = -1, "", cb_type.Items(0)))
                     Next
                 End If
             ElseIf e.Column Is clRENVEVIASize Then
@@ -253,7 +253,7 @@ Friend Class TransferpipeMaterials
                 nIndex = Load_User_PipeTypes(MaterialKeys(CStr(e.Node.GetValue(clRENVEVIAMaterial))), SizeKeys(CStr(e.Value)))
                 For Each N As TreeListNode In e.Node.Nodes
                     N.SetValue(clRENVEVIASize, e.Value)
-                    N.SetValue(clRENVEVIAType, cb_type.Items(0))
+                    N.SetValue(clRENVEVIAType, If(nIndex = -1, "", cb_type.Items(0)))
                 Next
 
             ElseIf (e.Column Is clRENVEVIAType) Then
