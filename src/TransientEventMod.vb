@@ -94,7 +94,7 @@ Module TransientEventMod
                         End If
                     Else
                         If TransientEventMultiConditionListLocal.ContainsKey(strEventIDSaved) Then
-                            EventString &= "".PadLeft(ind * 2) & TransientEventMultiConditionListLocal(strEventIDSaved).Name
+                            EventString &= "".PadLeft(ind * 2) & TransientEventMultiConditionListLocal(strEventIDSaved).Name & vbNewLine
                         Else
                             EventString &= "".PadLeft(ind * 2) & "Event Deleted" & vbNewLine
                         End If
@@ -152,7 +152,7 @@ Module TransientEventMod
                 ' refer to each other cannot recurse without end.
                 If Level < 6 Then
                     ' The number comes from the ID with every "M" removed, so "M012" gives 12.
-                    Return CheckMultiEventConsistent(jct, Val(EventID.Replace("M", "")), Level + 1, EventJctErrors)
+                    If CheckMultiEventConsistent(jct, Val(EventID.Replace("M", "")), Level + 1, EventJctErrors) = False Then Return False
                 End If
             Else
                 Dim SimpleEvnt As TransientEventSimple
@@ -166,6 +166,8 @@ Module TransientEventMod
                 Else
                     ' A simple event ID that is not in the list ends the check of this
                     ' multi-condition event with False.
+                    ErrorString = "Multi-condition Event <" & MultiEvnt.Name & "> " & vbNewLine & "     Simple Event <" & EventID & "> Error --> "
+                    JuncString = JunctionTypeText(jct.JctType) & " J" & jct.Number & " (" & jct.Name & ") "
                     AddEventJctError(ErrorString & " Simple Event does not exist",
                                             JuncString, EventJctErrors)
                     Return False
@@ -496,11 +498,12 @@ Module TransientEventMod
     ''' Both results are written into the events held in TransientEventSimpleList, in place.
     ''' </summary>
     Public Sub SetupMultiEventsForSolver()
-        ' If any event throws, the rest of the loop is abandoned without a message. The remaining
-        ' events keep whatever index and solver values they had before.
+        ' If an event throws, that event is skipped without a message and keeps whatever index
+        ' and solver values it had before; the loop moves on to the next event.
         Try
             Dim SimpleEvnt As TransientEventSimple
             For Each SimpleEvnt In TransientEventSimpleList.Values
+                Try
                 ' EventParameterType groups parameters by the kind of object they name. Values 1
                 ' to 3 resolve through junction tags, -1 and -2 through pipe tags, and 0 keeps the
                 ' stored index. The first and second objects are both resolved, even when the
@@ -631,6 +634,8 @@ Module TransientEventMod
                     Case Else
                         SimpleEvnt.Data.EventValueSolver = SimpleEvnt.Data.EventValue
                 End Select
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try
@@ -778,7 +783,7 @@ Module TransientEventMod
         End If
         'fix areas where deleted junctions will appear in string as -1
         'and where there are errors in event value units in strings
-        Return RetStr.ToString.Replace("-1", "").Replace("  ", " ")
+        Return System.Text.RegularExpressions.Regex.Replace(RetStr.ToString, "-1(?![0-9.,E])", "").Replace("  ", " ")
     End Function
     ''' <summary>
     ''' Adds the IDs of simple events under the given multi-condition event whose parameter matches,
