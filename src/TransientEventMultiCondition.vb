@@ -42,7 +42,8 @@ Friend Class TransientEventMultiCondition
 	Friend Sub New(MultiConditionEvent As TransientEventMultiCondition)
 		EventID = MultiConditionEvent.EventID
 		Oper = MultiConditionEvent.Oper
-		Events = New List(Of String)
+		Name = MultiConditionEvent.Name
+		Events = New List(Of String)(MultiConditionEvent.Events)
 	End Sub
 
 	Friend Sub New(ParseString As String)
@@ -111,6 +112,13 @@ Friend Class TransientEventMultiCondition
 	End Function
 
 	Friend Function IsValid() As Boolean Implements ITransientEvent.IsValid
+		Return IsValid(New HashSet(Of String))
+	End Function
+
+	Private Function IsValid(Visiting As HashSet(Of String)) As Boolean
+		If Not Visiting.Add(EventID) Then
+			Return False
+		End If
 		Try
 			' possibilities:
 			'   no events --> invalid
@@ -127,7 +135,7 @@ Friend Class TransientEventMultiCondition
 				If EventType(eventname) = TransientEventType.MultiCondition AndAlso eventname = EventID Then
 					Return False
 				ElseIf EventType(eventname) = TransientEventType.MultiCondition AndAlso eventname <> EventID AndAlso TransientEventMod.TransientEventMultiConditionList.ContainsKey(eventname) Then
-					If Not TransientEventMod.TransientEventMultiConditionList(eventname).IsValid Then
+					If Not TransientEventMod.TransientEventMultiConditionList(eventname).IsValid(Visiting) Then
 						Return False
 					End If
 				ElseIf Not TransientEventMod.TransientEventSimpleList(eventname).IsValid Then
@@ -137,6 +145,8 @@ Friend Class TransientEventMultiCondition
 			Return True
 		Catch ex As Exception
 			Return False
+		Finally
+			Visiting.Remove(EventID)
 		End Try
 	End Function
 
