@@ -243,10 +243,10 @@ Partial Friend Class TransientOutputFile
 	End Sub
 
 	Friend Function GetNumGasBubblesForTimeStep(ByVal TimeStep As Integer) As Integer
-		' CType rounds to the nearest integer instead of flooring, so TimeStep 13 with Frequency 5
-		' gives index 3, where GetGasBubbleInfoForTimeStep uses 2. The index is not clamped, so a
+		' Int floors the quotient, so TimeStep 13 with Frequency 5 gives index 2, as in
+		' GetGasBubbleInfoForTimeStep. The index is not clamped, so a
 		' step past the list throws.
-		Return Me.NumGasBubblesByStep.Item(CType(TimeStep / Me.Frequency, Integer))
+		Return Me.NumGasBubblesByStep.Item(CType(Int(TimeStep / Me.Frequency), Integer))
 	End Function
 
 	Friend Sub GetGasBubbleInfoForTimeStep(ByVal TimeStep As Integer, ByVal BubbleNum As Integer, ByRef GBID As Integer, ByRef NumSegments As Integer, ByRef GasBubbleInfo As List(Of Single))
@@ -266,9 +266,8 @@ Partial Friend Class TransientOutputFile
 			' First get the index into the Time Step List
 
 			Dim TimeInStepList As Integer = CType(Int(TimeStep / Me.Frequency), Integer)
-			' BubbleNum is 1-based. If it is out of range, the exception is swallowed before
-			' GasBubbleInfo is cleared, so the caller's list and ByRef values keep their old
-			' contents.
+			' BubbleNum is 1-based. If it is out of range, or a record read fails, the exception
+			' is passed on to the caller.
 			ptrToRec = Me.GasBubbleStartRecListByStep.Item(TimeInStepList).Item(BubbleNum - 1)
 			GBID = GasBubbleIDsByStep.Item(TimeInStepList).Item(BubbleNum - 1)
 			NumSegments = Me.NumGasSegsByStep.Item(TimeInStepList).Item(BubbleNum - 1)
@@ -286,7 +285,7 @@ Partial Friend Class TransientOutputFile
 				Next
 			Next
 		Catch ex As Exception
-
+			Throw
 		End Try
 	End Sub
 
@@ -489,19 +488,19 @@ Public Class RENVEVIAComboBoxCustomDraw
 					' The button rectangle extends 1 pixel past each client edge, which pushes its
 					' border outside the visible area. The drop-down arrow takes the rightmost 18
 					' pixels.
-					System.Windows.Forms.ButtonRenderer.DrawButton(Me.CreateGraphics(), New Rectangle(ClientRectangle.X - 1, ClientRectangle.Y - 1, ClientRectangle.Width + 2, ClientRectangle.Height + 2), System.Windows.Forms.VisualStyles.PushButtonState.Hot)
-					System.Windows.Forms.ComboBoxRenderer.DrawDropDownButton(Me.CreateGraphics(), New Rectangle(ClientRectangle.Width - 18, ClientRectangle.Y, 18, ClientRectangle.Height), System.Windows.Forms.VisualStyles.ComboBoxState.Hot)
+					System.Windows.Forms.ButtonRenderer.DrawButton(e.Graphics, New Rectangle(ClientRectangle.X - 1, ClientRectangle.Y - 1, ClientRectangle.Width + 2, ClientRectangle.Height + 2), System.Windows.Forms.VisualStyles.PushButtonState.Hot)
+					System.Windows.Forms.ComboBoxRenderer.DrawDropDownButton(e.Graphics, New Rectangle(ClientRectangle.Width - 18, ClientRectangle.Y, 18, ClientRectangle.Height), System.Windows.Forms.VisualStyles.ComboBoxState.Hot)
 				Else
-					System.Windows.Forms.ButtonRenderer.DrawButton(Me.CreateGraphics(), New Rectangle(ClientRectangle.X - 1, ClientRectangle.Y - 1, ClientRectangle.Width + 2, ClientRectangle.Height + 2), System.Windows.Forms.VisualStyles.PushButtonState.Pressed)
-					System.Windows.Forms.ComboBoxRenderer.DrawDropDownButton(Me.CreateGraphics(), New Rectangle(ClientRectangle.Width - 18, ClientRectangle.Y, 18, ClientRectangle.Height), System.Windows.Forms.VisualStyles.ComboBoxState.Pressed)
+					System.Windows.Forms.ButtonRenderer.DrawButton(e.Graphics, New Rectangle(ClientRectangle.X - 1, ClientRectangle.Y - 1, ClientRectangle.Width + 2, ClientRectangle.Height + 2), System.Windows.Forms.VisualStyles.PushButtonState.Pressed)
+					System.Windows.Forms.ComboBoxRenderer.DrawDropDownButton(e.Graphics, New Rectangle(ClientRectangle.Width - 18, ClientRectangle.Y, 18, ClientRectangle.Height), System.Windows.Forms.VisualStyles.ComboBoxState.Pressed)
 				End If
 			Else
 				If Mousedover Then
-					System.Windows.Forms.ButtonRenderer.DrawButton(Me.CreateGraphics(), New Rectangle(ClientRectangle.X - 1, ClientRectangle.Y - 1, ClientRectangle.Width + 2, ClientRectangle.Height + 2), System.Windows.Forms.VisualStyles.PushButtonState.Hot)
-					System.Windows.Forms.ComboBoxRenderer.DrawDropDownButton(Me.CreateGraphics(), New Rectangle(ClientRectangle.Width - 18, ClientRectangle.Y, 18, ClientRectangle.Height), System.Windows.Forms.VisualStyles.ComboBoxState.Hot)
+					System.Windows.Forms.ButtonRenderer.DrawButton(e.Graphics, New Rectangle(ClientRectangle.X - 1, ClientRectangle.Y - 1, ClientRectangle.Width + 2, ClientRectangle.Height + 2), System.Windows.Forms.VisualStyles.PushButtonState.Hot)
+					System.Windows.Forms.ComboBoxRenderer.DrawDropDownButton(e.Graphics, New Rectangle(ClientRectangle.Width - 18, ClientRectangle.Y, 18, ClientRectangle.Height), System.Windows.Forms.VisualStyles.ComboBoxState.Hot)
 				Else
-					System.Windows.Forms.ButtonRenderer.DrawButton(Me.CreateGraphics(), New Rectangle(ClientRectangle.X - 1, ClientRectangle.Y - 1, ClientRectangle.Width + 2, ClientRectangle.Height + 2), System.Windows.Forms.VisualStyles.PushButtonState.Normal)
-					System.Windows.Forms.ComboBoxRenderer.DrawDropDownButton(Me.CreateGraphics(), New Rectangle(ClientRectangle.Width - 18, ClientRectangle.Y, 18, ClientRectangle.Height), System.Windows.Forms.VisualStyles.ComboBoxState.Normal)
+					System.Windows.Forms.ButtonRenderer.DrawButton(e.Graphics, New Rectangle(ClientRectangle.X - 1, ClientRectangle.Y - 1, ClientRectangle.Width + 2, ClientRectangle.Height + 2), System.Windows.Forms.VisualStyles.PushButtonState.Normal)
+					System.Windows.Forms.ComboBoxRenderer.DrawDropDownButton(e.Graphics, New Rectangle(ClientRectangle.Width - 18, ClientRectangle.Y, 18, ClientRectangle.Height), System.Windows.Forms.VisualStyles.ComboBoxState.Normal)
 				End If
 			End If
 		Catch ex As Exception
