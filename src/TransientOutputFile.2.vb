@@ -284,6 +284,14 @@ Partial Friend Class TransientOutputFile
 		StartRecord = StartRecord + NumParamsPerOptPipe
 		If ParamCount <> NumParamsPerOptPipe Then WriteLog()
 
+		'OPT pumps, OPT CVs, OPT general junctions and slurry are not kept here, so pass over them
+		If ASCIIFile Then
+			For RecNum = 1 To NumParamsPerOptPump + NumParamsPerOptCV + NumParamsPerOptGenJct + NumParamsPerSlurry
+				LineInput(OutFileNum)
+			Next RecNum
+		End If
+		StartRecord = StartRecord + NumParamsPerOptPump + NumParamsPerOptCV + NumParamsPerOptGenJct + NumParamsPerSlurry
+
 		' The fluid section exists only when the file has pure fluids. Sources other than 2 and 6
 		' read no IDs and do not advance StartRecord before the fluid parameter IDs.
 		If NumPureFluidsInFile > 0 Then
