@@ -450,8 +450,8 @@ Partial Friend Class TransientOutputFile
             ' Preserve keeps the fixed slots already filled.
             ReDim Preserve Buf(NumGeneralHeaderLines)
             For I = 1 To NumPAmbientTablePairs
-                Buf(59 + I * 2 - 1) = CSng(ComponentData.SystemData.AmbientPressureTable.XValueSolverUnits(I)) 'Time(or other independent variable)
-                Buf(59 + I * 2) = CSng(ComponentData.SystemData.AmbientPressureTable.YValueSolverUnits(I, 1)) 'Pressure
+                Buf(NumGeneralHeaderLines - NumPAmbientTablePairs * 2 + I * 2 - 1) = CSng(ComponentData.SystemData.AmbientPressureTable.XValueSolverUnits(I)) 'Time(or other independent variable)
+                Buf(NumGeneralHeaderLines - NumPAmbientTablePairs * 2 + I * 2) = CSng(ComponentData.SystemData.AmbientPressureTable.YValueSolverUnits(I, 1)) 'Pressure
             Next I
         End If
 
