@@ -148,7 +148,7 @@ Partial Friend Class TransientOutputFile
             NumFluidPramsPerJct = CInteger(HeaderLine(45), False)
         End If
 
-        If (FileVersion = 4) Then
+        If (FileVersion = 4) And b <> appNumbers.appNumberArrow Then
             NumParamsPerPipeCostReport = CInteger(HeaderLine(40), False)
             NumParamsPerJctCostReport = CInteger(HeaderLine(41), False)
         ElseIf FileVersion >= 5 Then
