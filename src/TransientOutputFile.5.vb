@@ -490,8 +490,11 @@ Partial Friend Class TransientOutputFile
             ' value was written at.
             FileGet(OutFileNum, TempSingle, RecordNum)
         Else 'NOTE: NOT tested; don't think Seek command worked with text files
-            Seek(OutFileNum, RecordNum)
+            Seek(OutFileNum, 1)
             Dim StringValue As String
+            For LineCnt As Long = 1 To RecordNum - 1
+                LineInput(OutFileNum)
+            Next
             ' A text file holds one value per line, matching the PrintLine calls on the write
             ' side.
             StringValue = LineInput(OutFileNum)
