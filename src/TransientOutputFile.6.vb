@@ -451,7 +451,7 @@ Partial Class TransientOutputFile
         End If
 
         'If a file with the same name already exists, remove that file.
-        If FileExists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath) Then
+        If FileExists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath) OrElse OutFileNum > 0 Then
             ' Closes the current handle so the existing file is not held open when it is replaced.
             CloseFile(False)
         End If
