@@ -59,7 +59,7 @@ Partial Friend Class TransientOutputFile
 
     ''' <summary>
     ''' Same range rules as GetMaxMinValue, but each step is read one at a time through
-    ''' GetAxialPointParameter. Step i goes to slot i + 1, so for the whole run steps 0 to
+    ''' GetAxialPointParameter. Step i goes to slot i - first step + 1, so for the whole run steps 0 to
     ''' NumTimeSteps fill slots 1 to NumTimeSteps + 1.
     ''' </summary>
     Friend Function GetMaxMinAxialPointValue(ByRef ObjectIndexInFile As Integer, ByRef OutputParameter As GraphProfileEnum, _
@@ -85,8 +85,14 @@ Partial Friend Class TransientOutputFile
             timeStart = 0.0
             timeEnd = -1.0
         End If
-        For i As Long = timeStepStart To timeStepEnd
-            TempArray(i + 1) = GetAxialPointParameter(OutputParameter, ObjectIndexInFile, AxPoint, 0, i, "None", True)
+        Dim FirstStep As Long = timeStepStart
+        Dim LastStep As Long = timeStepEnd
+        If Not AllTime And (timeStepStart < 0 Or timeStepEnd < 0) Then
+            FirstStep = GetNearestTimeStepInFile(timeStart)
+            LastStep = GetNearestTimeStepInFile(timeEnd)
+        End If
+        For i As Long = FirstStep To LastStep
+            TempArray(i - FirstStep + 1) = GetAxialPointParameter(OutputParameter, ObjectIndexInFile, AxPoint, 0, i, "None", True)
         Next
         MaxMinBaseValue = MaxMinSet(TempArray, MaxMin)
         If ReturnInBaseUnits Then
@@ -121,8 +127,8 @@ Partial Friend Class TransientOutputFile
     End Sub
 
     ''' <summary>
-    ''' Returns when the extreme occurs, not its value. The time is StartTime + i * DeltaTime, so
-    ''' with StartTime 0, DeltaTime 0.005 and i = 40 it is 0.2. Strict comparisons keep the first
+    ''' Returns when the extreme occurs, not its value. The time is StartTime + (first step + i) * DeltaTime, so
+    ''' with StartTime 0, DeltaTime 0.005, first step 0 and i = 40 it is 0.2. Strict comparisons keep the first
     ''' occurrence when values tie. If nothing passes the ±1E+30 start value, the time stays 0.
     ''' </summary>
     Friend Function GetMaxMinValueTime(ByRef ObjectType As TransObjTypeEnum, ByRef ObjectIndexInFile As Integer, ByRef ParamType As Integer, ByRef MaxMin As MaxMinEnum, Optional ByRef AllTime As Boolean = True, Optional ByRef timeStart As Single = 0.0, _
@@ -138,6 +144,8 @@ Partial Friend Class TransientOutputFile
             timeStart = 0.0
             timeEnd = -1.0
         End If
+        Dim StepOffset As Long = timeStepStart
+        If StepOffset < 0 Then StepOffset = GetNearestTimeStepInFile(timeStart)
         GetRangeValues(ObjectType, ObjectIndexInFile, ParamType, NumPts, TempArray, timeStart, timeEnd, timeStepStart, timeStepEnd, Units, ReturnInBaseUnits, False, Nothing)
         MaxMinTime = 0.0
         If MaxMin = MaxMinEnum.MaxFlag Then
@@ -150,13 +158,13 @@ Partial Friend Class TransientOutputFile
             Case MaxMinEnum.MaxFlag
                 If TempArray(i) > MaxMinValue Then
                     MaxMinValue = TempArray(i)
-                    MaxMinTime = StartTime + (i * DeltaTime)
+                    MaxMinTime = StartTime + ((StepOffset + i) * DeltaTime)
                 End If
 
             Case MaxMinEnum.MinFlag
                 If TempArray(i) < MaxMinValue Then
                     MaxMinValue = TempArray(i)
-                    MaxMinTime = StartTime + (i * DeltaTime)
+                    MaxMinTime = StartTime + ((StepOffset + i) * DeltaTime)
                 End If
             End Select
         Next
@@ -191,10 +199,8 @@ Partial Friend Class TransientOutputFile
             TempString = LineInput(OutFileNum)
             FileVersion = CInteger(TempString, TempBlnVal)
             If FileVersion >= 7 Then
-                Seek((OutFileNum), 2)
                 TempString = LineInput(OutFileNum)
                 OrigFileAppNum = CInteger(TempString, TempBlnVal)
-                Seek((OutFileNum), 3)
                 TempString = LineInput(OutFileNum)
                 OrigFileAppVer = CInteger(TempString, TempBlnVal)
             End If
