@@ -438,8 +438,12 @@ Partial Friend Class TransientOutputFile
                 If Not ASCIIFile Then
                     FileGet(OutFileNum, DummData, TempRecNum)
                 Else
-                    ' ASCII files only read the next line at the current position, not the record
-                    ' before the cost report.
+                    ' ASCII files hold one record per line, so the lines before that record are
+                    ' passed over from the start and its line is read.
+                    Seek(OutFileNum, 1)
+                    For LineCnt As Long = 1 To TempRecNum - 1
+                        LineInput(OutFileNum)
+                    Next
                     Dim Dumstr = LineInput(OutFileNum)
                 End If
 
@@ -527,6 +531,7 @@ Partial Friend Class TransientOutputFile
         Try
             ReadRecord(TempRec, TempSingle)
             NumRunCompleteRecords = CInt(TempSingle)
+            TempRec += 1
         Catch ex As Exception
             NumRunCompleteRecords = 0
             RunCompleteStatus = 0
@@ -540,9 +545,11 @@ Partial Friend Class TransientOutputFile
                 ReadRecord(TempRec, TempSingle)
                 RunCompleteStatus = CInt(TempSingle)
                 RunCompleteFlag = RunCompleteStatus
+                TempRec += 1
 
                 ReadRecord(TempRec, TempSingle)
                 RunTerminatedTimeStep = CInt(TempSingle)
+                TempRec += 1
 
                 ReadRecord(TempRec, TempSingle)
                 RunTerminatedTime = TempSingle
