@@ -361,8 +361,8 @@ Friend Class UndefinedObjects_UC
                 ' its own.
                 If Ind = 0 Then : Exit For : End If ' no undefined pipes
                 PipeIndex = Ind
-                ' Filling each pipe's list rebinds LST_UndefinedProperties, so the panel is left
-                ' showing the last item written.
+                ' Filling each pipe's list rebinds LST_UndefinedProperties, so the panel is
+                ' refilled for the selected row at the end.
                 Me.FillPipePropertyDefList(PipeIndex, NumLines, LineString)
                 ' Blocks are separated by a blank line, with none before the first.
                 If Not FirstTime Then
@@ -402,11 +402,8 @@ Friend Class UndefinedObjects_UC
                 .SetText(CompleteStr.ToString())
             End If
         End With
-        ' The properties list is emptied again here when no pipe row is selected.
-        If LST_UndefinedPipes.SelectedIndex = -1 Then
-            LST_UndefinedProperties.BindStart()
-            LST_UndefinedProperties.BindEnd()
-        End If
+        ' The properties list is refilled for the selected row, or emptied when none is selected.
+        RefillSelectedProperties()
     End Sub
     Private Sub BTN_Expand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarBTN_Expand.ItemClick
         ' While this is set, SetStatusGroupHeights returns at once, so heights are worked out once
@@ -483,10 +480,24 @@ Friend Class UndefinedObjects_UC
             FileClose(i)
             ' The copy handler does the same clean-up after the properties list was overwritten by
             ' the fills above.
-            If LST_UndefinedPipes.SelectedItems.Count <> 1 Then
-                LST_UndefinedProperties.BindStart()
-                LST_UndefinedProperties.BindEnd()
-            End If
+            RefillSelectedProperties()
+        End If
+    End Sub
+    Private Sub RefillSelectedProperties()
+        Dim Index As Integer = 0, NumLines As Integer
+        Dim LineString(1) As String
+        If LST_UndefinedPipes.SelectedIndex <> -1 Then
+            Index = LST_UndefinedPipes.RENVEVIAListSelectedValue()
+        ElseIf LST_UndefinedJcts.SelectedIndex <> -1 Then
+            Index = LST_UndefinedJcts.RENVEVIAListSelectedValue()
+        End If
+        If Index < 0 Then
+            FillPipePropertyDefList(Math.Abs(Index), NumLines, LineString)
+        ElseIf Index > 0 Then
+            FillJctPropertyDefList(Index, NumLines, LineString)
+        Else
+            LST_UndefinedProperties.BindStart()
+            LST_UndefinedProperties.BindEnd()
         End If
     End Sub
 #End Region
