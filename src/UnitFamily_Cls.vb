@@ -181,10 +181,12 @@ Class UnitFamily_Cls
         ReDim Preserve mvarUnitType(mvarNumUnits)
 
         For Index = 0 To 2
-            ' A default pointing at the removed unit is not cleared and now refers to the unit
-            ' that followed it.
+            ' A default pointing at the removed unit now refers to the unit that followed it,
+            ' or is unset (0) when the removed unit was the last one.
             If mvarDefaultUnitIndex(Index) > RemoveIndex Then
                 mvarDefaultUnitIndex(Index) = mvarDefaultUnitIndex(Index) - 1
+            ElseIf mvarDefaultUnitIndex(Index) > mvarNumUnits Then
+                mvarDefaultUnitIndex(Index) = 0
             End If
         Next Index
 
