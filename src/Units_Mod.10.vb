@@ -221,17 +221,20 @@ Partial Module Units_Mod
 
         Dim UnitFamily_i As Integer
         Dim UnitTypes_j As Integer
+        Dim AnyWritten As Boolean
 
         For UnitFamily_i = 0 To 44
             With UnitFamily(UnitFamily_i)
                 StreamWriter.Write(.FamilyName & "=")
+                AnyWritten = False
 
                 For UnitTypes_j = 1 To .NumUnits
                     With .UnitType(UnitTypes_j)
                         ' Status 0 units are left out of both lists, and the same units are
                         ' skipped in both lines so positions in the two lists match.
                         If .Status <> 0 Then
-                            If UnitTypes_j > 1 Then StreamWriter.Write(",")
+                            If AnyWritten Then StreamWriter.Write(",")
+                            AnyWritten = True
                             ' A leading "*" marks a unit whose Status is 2.
                             If .Status = 2 Then StreamWriter.Write("*")
                             StreamWriter.Write(.Name)
@@ -240,10 +243,12 @@ Partial Module Units_Mod
                 Next
                 StreamWriter.WriteLine()
                 StreamWriter.Write("Custom " & .FamilyName & "=")
+                AnyWritten = False
                 For UnitTypes_j = 1 To .NumUnits
                     With .UnitType(UnitTypes_j)
                         If .Status <> 0 Then
-                            If UnitTypes_j > 1 Then StreamWriter.Write(",")
+                            If AnyWritten Then StreamWriter.Write(",")
+                            AnyWritten = True
                             StreamWriter.Write(.AlternateUnit)
                         End If
                     End With
