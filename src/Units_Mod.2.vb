@@ -205,6 +205,8 @@ Partial Module Units_Mod
 
     Friend Function Convert_From_DeltaRankine(ByVal Units As String) As Single
 
+        Units = Units.Trim
+
         Select Case Units
             ' Only a scale factor applies here, with no offset, because the value is a temperature
             ' difference. An 18-degree R difference becomes 10 K or 10 deg. C.
