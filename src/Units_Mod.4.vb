@@ -361,8 +361,9 @@ Partial Module Units_Mod
     ''' </summary>
     ''' <returns>1 [Units] = [result value] delta R</returns>
     Public Function Convert_To_DeltaRankine(ByVal Units As String) As Single
-        ' Units is not trimmed here, unlike the other converters, so " deg. C" with a space falls
-        ' to the warning and a factor of 1.
+        ' Units is trimmed here, like the other converters, so " deg. C" with a space still
+        ' matches its case.
+        Units = Units.Trim
         Select Case Units
             ' These are difference factors only. A 10 deg. C rise is 18 delta R, but an absolute
             ' Celsius or Fahrenheit reading also needs an offset that this function does not
