@@ -86,13 +86,13 @@ Partial Module Units_Mod
         Select Case Units
 
             Case "cm/sec2" : Return 0.0328084
-            Case "cm/min2" : Return 0.00000015189075
+            Case "cm/min2" : Return 0.0000091134444
             Case "feet/sec2" : Return 1
             Case "feet/min2" : Return 0.00027777778
             Case "meters/sec2" : Return 3.28084
-            Case "meters/min2" : Return 0.0000151890745
+            Case "meters/min2" : Return 0.00091134444
             Case "inches/sec2" : Return 0.08333333
-            Case "inches/min2" : Return 3.85802455 * 0.0000001
+            Case "inches/min2" : Return 2.3148148 * 0.00001
             Case Else
                 ShowUnitsConversionErrorMessage("acceleration", Units)
                 Return 1
