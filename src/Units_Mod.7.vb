@@ -445,7 +445,7 @@ Partial Module Units_Mod
 
         If UnitType > 44 Then
             LocalList.Items.Clear()
-            If LocalList.SelectedIndex = -1 Then
+            If LocalList.SelectedIndex = -1 And LocalList.Items.Count > 0 Then
                 LocalList.SelectedIndex = 0
             End If
             Exit Sub
