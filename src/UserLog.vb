@@ -414,13 +414,18 @@ Module UserLog
         'get the log entry
         Dim lngReturn As Integer = GetPrivateProfileString("USAGE LOG", strSearchKey, "*Error*", _
          objString, objString.Capacity, LogFilePath)
+        Do While lngReturn >= objString.Capacity - 1
+            objString.Capacity *= 2
+            lngReturn = GetPrivateProfileString("USAGE LOG", strSearchKey, "*Error*", _
+             objString, objString.Capacity, LogFilePath)
+        Loop
         Dim strEntry As String = TrimNulls(objString.ToString)
 
         Dim bolErrorInLog As Boolean = False
         'now compare the user name and computer name
         If strEntry = "*Error*" Then
             bolErrorInLog = True
-        ElseIf strEntry.Substring(0, strNewEntry.Length) <> strNewEntry Then
+        ElseIf Not strEntry.StartsWith(strNewEntry, StringComparison.Ordinal) Then
             bolErrorInLog = True
         End If
 
@@ -609,6 +614,11 @@ Module UserLog
                 'get the log entry
                 lngReturn = GetPrivateProfileString("USAGE LOG", strTemp, "*Error*", _
                  objString, objString.Capacity, LogFilePath)
+                Do While lngReturn >= objString.Capacity - 1
+                    objString.Capacity *= 2
+                    lngReturn = GetPrivateProfileString("USAGE LOG", strTemp, "*Error*", _
+                     objString, objString.Capacity, LogFilePath)
+                Loop
                 strEntry = objString.ToString
                 strEntrystring = TrimNulls(strEntry)
 
@@ -624,8 +634,9 @@ Module UserLog
                         Dim strDateChk As String
                         strDateChk = ParseLogOffDate(strEntrystring)
                         ' An entry without a log-off date yields a value that is not a date, so it
-                        ' is taken as a session that never logged off and is marked.
-                        If Not IsDate(strDateChk) Then
+                        ' is taken as a session that never logged off and is marked once.
+                        If Not IsDate(strDateChk) AndAlso _
+                         Not strEntrystring.EndsWith(", *** Log off error ***", StringComparison.Ordinal) Then
                             intLin = liCount1
 
                             'log the error date
@@ -1342,6 +1353,11 @@ Module UserLog
 			strKeyword = "User" & ToSTR(ndx)
 			lngRet = GetPrivateProfileString("CURRENT USER INFO", strKeyword, "*Error*", _
 			   objString, objString.Capacity, LogFilePath)
+			Do While lngRet >= objString.Capacity - 1
+				objString.Capacity *= 2
+				lngRet = GetPrivateProfileString("CURRENT USER INFO", strKeyword, "*Error*", _
+				   objString, objString.Capacity, LogFilePath)
+			Loop
 			strEntry = objString.ToString
 			sCurrentLog(ndx) = TrimNulls(strEntry)
 		Next ndx
