@@ -166,6 +166,11 @@ Partial Friend Class UserOptions_Form
         '
         'Remove user controls from their container panel:
         '
+        ' The pages nulled below are disposed; the graphs page is kept and reused.
+        For Each Page As Control In New Control() {UCGenShow, UCGenOther, UCUnitSystem, UCUnitItems, UCUnitCustom, UCDispVisual, UCDispToolbars,
+                UCWkspGrid, UCWkspPipe, UCWkspJcts, UCWkspLabels, UCWkspColors, UCWkspOther, UCParamPipeJct, UCParamTypes, UCFileLocation, UCFileBackup, UCWaterhammer, UCSizingPrefs}
+            If Page IsNot Nothing Then Page.Dispose()
+        Next
         Me.PNL_UserOptionControlFrame.Controls.Clear()
         '
         'Render all child user controls to nothing
@@ -478,9 +483,9 @@ Partial Friend Class UserOptions_Form
         ' written the page values into the globals. Output windows may also already be cleared.
         If CheckForUnitProblems() Then Exit Sub
 
-        ' The key saved here is what Load searches for to reopen this page. This line requires a
-        ' selected node with a Tag.
-        LastUserOptionSelected = TVW_Options.SelectedNode.Tag.ToString
+        ' The key saved here is what Load searches for to reopen this page. It is saved only when
+        ' a node is selected, and that node needs a Tag.
+        If Not TVW_Options.SelectedNode Is Nothing Then LastUserOptionSelected = TVW_Options.SelectedNode.Tag.ToString
 
         ' Preferences reach the INI only after the unit check passes.
         Call Write_INI_GeneralPref()
