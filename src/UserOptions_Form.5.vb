@@ -83,7 +83,7 @@ Partial Friend Class UserOptions_Form
 			TempString = "ScenarioPanelDock"
 			GetInputLine(TempString, FN, temp_Renamed, ErrorMessage)
 			If FN = 0 And err_FN = True Then GoTo Read_Error
-			If FN > 0 Then MainForm.ScenarioPanelDock = CInt(temp_Renamed)
+			If FN > 0 Then MainForm.ScenarioPanelDock = CInteger(temp_Renamed)
 			
 			MainForm = Nothing
 			
@@ -157,8 +157,8 @@ Read_Error:
                 GetInputLine(TempString, FN, temp, ErrorMessage)
                 If FN = 0 And err_FN = True Then GoTo Read_Error
                 If FN > 0 Then
-                    ' Convert.ToInt32 throws a FormatException on non-numeric text.
-                    NewValue = Convert.ToInt32(temp)
+                    ' Non-numeric text sends the section to defaults.
+                    If Not Integer.TryParse(temp, NewValue) Then GoTo Read_Error
                     ' Values under 10000 reset to 500000, not to 10000, and values over 1000000
                     ' are capped. For example, 5000 gives 500000, 2000000 gives 1000000, and
                     ' 250000 is kept. GraphMaxTotalPoints is set outside GeneralPref despite the
