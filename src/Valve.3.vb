@@ -457,6 +457,8 @@ Partial Friend Class Valve
                         res = "User Specified"
                     Case valveSourceEnum.valveSourceDarby3K
                         res = "3-K (Darby)"
+                    Case valveSourceEnum.valveSourceEquivLength
+                        res = "Equivalent Length"
                     Case Else
                         'unexpected condition
                 End Select
