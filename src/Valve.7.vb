@@ -215,11 +215,11 @@ Partial Friend Class Valve
 
 				'check that initial transient value matches the special condition open pct
 				If Not CvKvFromTable = 1 Then
+					If GetAppNumber() = 6 Or GetAppNumber() = 20 Then TransientAreaValue = GetCVFromOpenPercent(TransientLossValue, True)
+
 					' The transient open percentage is converted to Cv/Kv so it can be compared
 					' with the steady Cv/Kv.
 					TransientLossValue = GetCVFromOpenPercent(TransientLossValue, False)
-
-					If GetAppNumber() = 6 Or GetAppNumber() = 20 Then TransientAreaValue = GetCVFromOpenPercent(TransientLossValue, True)
 					If ParentObj.SpecialCondition = 1 And Not PctDependentValues = 2 Then TransientLossLabel = "open percentage"
 				End If
 
