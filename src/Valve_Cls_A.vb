@@ -200,7 +200,7 @@ Friend Partial Class Valve
 
                                 If EquivLengthLossType = 3 Then
                                     mvarUserLossValue = .mvarUserLossValue
-                                    mvarUserLossValue2 = .mvarUserLossValue
+                                    mvarUserLossValue2 = .mvarUserLossValue2
                                 ElseIf upstrPipeIndex > 0 Then
                                     If PipeObj(upstrPipeIndex).RoughnessType = 3 Then
                                         ' The diameter is passed in inches, e.g. an IDFeet of 0.5
@@ -258,6 +258,10 @@ Friend Partial Class Valve
                                     s2 = "Kv Constant"
                                 ElseIf .LossType = 1 Then
                                     s2 = "K Constant"
+                                ElseIf .LossType = 2 Then
+                                    s2 = "K Variable"
+                                ElseIf .LossType = 3 Then
+                                    s2 = "Resistance Curve"
                                 End If
 
                                 JctObj(ParentJctIndex).AddStringToErrorArray("Junction J" & CommonStrings.ToSTR(JctObj(ParentJctIndex).Number) & " - New Valve transient Loss Model (" & s2 & ") does not match original Valve Loss Model (" & s & ").")
@@ -293,6 +297,10 @@ Friend Partial Class Valve
                                     s2 = "Kv Constant"
                                 ElseIf .LossType = 1 Then
                                     s2 = "K Constant"
+                                ElseIf .LossType = 2 Then
+                                    s2 = "K Variable"
+                                ElseIf .LossType = 3 Then
+                                    s2 = "Resistance Curve"
                                 End If
 
                                 JctObj(ParentJctIndex).AddStringToErrorArray("Junction J" & CommonStrings.ToSTR(JctObj(ParentJctIndex).Number) & " - New Valve transient Loss Model (" & s2 & ") does not match original Valve Loss Model (" & s & ").")
