@@ -532,7 +532,7 @@ Partial Friend Class Valve_Form
                         End If
                     End If
 
-                    VerifyMaxThreshold = .YValue(Index, 1)
+                    VerifyMaxThreshold = .YValue(Index, 3)
                     If VerifyMaxThreshold > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(Index, 4, ToSTR(.YValue(Index, 3)))
                     Else
@@ -547,7 +547,7 @@ Partial Friend Class Valve_Form
                         End If
                     End If
 
-                    VerifyMaxThreshold = .YValue(Index, 1)
+                    VerifyMaxThreshold = .YValue(Index, 5)
                     If VerifyMaxThreshold > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(Index, 6, ToSTR(.YValue(Index, 5)))
                     Else
@@ -562,7 +562,7 @@ Partial Friend Class Valve_Form
                         End If
                     End If
 
-                    VerifyMaxThreshold = .YValue(Index, 1)
+                    VerifyMaxThreshold = .YValue(Index, 7)
                     If VerifyMaxThreshold > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(Index, 8, ToSTR(.YValue(Index, 7)))
                     Else
