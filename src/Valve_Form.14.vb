@@ -163,6 +163,11 @@ Partial Friend Class Valve_Form
 
         End If
 
+        'Prevents the key from reaching the textbox
+        If KeyCode = 0 Then
+            eventArgs.Handled = True
+            eventArgs.SuppressKeyPress = True
+        End If
 
     End Sub
 
@@ -652,7 +657,10 @@ Partial Friend Class Valve_Form
         dlg.ShowDialog(Me)
 
         ' Cancel leaves the existing FD, xt and FL fields unchanged.
-        If dlg.DialogResult = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If dlg.DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+            dlg.Dispose()
+            Exit Sub
+        End If
 
         ' The fields are cleared first, and only positive values from the guide are written back.
         ' A zero or negative result leaves its field blank.
@@ -665,6 +673,8 @@ Partial Friend Class Valve_Form
         If dlg.FL > 0 Then TXT_FL.Text = ToSTR(dlg.FL)
 
         If dlg.XT > 0 Then TXT_xt.Text = ToSTR(dlg.XT)
+
+        dlg.Dispose()
 
 
     End Sub
