@@ -432,8 +432,8 @@ Partial Friend Class Valve_Form
         Else
             Units_Mod.Load_Diameter_Units(CMB_RedPortUnits)
             LBL_PortDia.Text = "Port Diameter (d1)"
-            varRedPortDia = (CSng(CommonNumbers.CSingle((TXT_PortDia.Text))) * Convert_To_Feet(CMB_RedPortUnits.Text) / 0.08333333)
             CMB_RedPortUnits.RENVEVIAListSetSelectedItem(varUnits2, True)
+            varRedPortDia = (CSng(CommonNumbers.CSingle((TXT_PortDia.Text))) * Convert_To_Feet(CMB_RedPortUnits.Text) / 0.08333333)
         End If
         ' The flag is consumed here. Cases 16 to 18 must set it again before every call, and all
         ' other types run with diameter units.
