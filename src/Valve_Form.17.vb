@@ -541,14 +541,16 @@ Partial Friend Class Valve_Form
         Dim Shift As Integer = eventArgs.KeyData \ &H10000
 
         If OPT_ValveSource_Darby3K.Checked Then
-            If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+            If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) AndAlso (CMB_AltLoss.RENVEVIAListSelectedValue <> LossMethodType.LossMethodType_3K_user) AndAlso OPT_ValveSource_User.Checked = False Then
                 ShowMessage("3-K valve losses cannot be modified. To enter custom loss coefficients select the User Defined 3-K type.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, -1, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
                 KeyCode = 0
+                eventArgs.SuppressKeyPress = True
             End If
         ElseIf OPT_ValveSource_EquivLength.Checked Then
             If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
                 ShowMessage("Adjusted Equivalent Length valve losses cannot be modified.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, -1, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
                 KeyCode = 0
+                eventArgs.SuppressKeyPress = True
             End If
         Else
         End If
@@ -591,10 +593,11 @@ Partial Friend Class Valve_Form
         Dim KeyCode As Integer = eventArgs.KeyCode
         Dim Shift As Integer = eventArgs.KeyData \ &H10000
 
-        If OPT_ValveSource_Handbook.Checked Then
-            If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+        If OPT_ValveSource_Darby3K.Checked Then
+            If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) AndAlso (CMB_AltLoss.RENVEVIAListSelectedValue <> LossMethodType.LossMethodType_3K_user) AndAlso OPT_ValveSource_User.Checked = False Then
                 ShowMessage("3-K valve losses cannot be modified. To enter custom loss coefficients select the User Defined 3-K type.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, -1, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
                 KeyCode = 0
+                eventArgs.SuppressKeyPress = True
             End If
         Else
         End If
