@@ -240,9 +240,10 @@ Partial Friend Class Valve_Form
         Dim SteadyStateOpenPct As Single
         Dim SteadysStateLossData As Single
         ' With the characteristic source, a percent open that parses is enough to count as
-        ' steady-state data, and the loss text is not parsed, so SteadysStateLossData stays 0.
+        ' steady-state data, and the loss is taken from the characteristic at that percent open.
         ' Otherwise the loss text must parse.
         Dim HasSteadyStateLossData As Boolean = If(OPT_ValveSource_Characteristic.Checked AndAlso Single.TryParse(TXT_PctOpen.Text, SteadyStateOpenPct), True, Single.TryParse(TXT_Loss.Text, SteadysStateLossData))
+        If OPT_ValveSource_Characteristic.Checked AndAlso Single.TryParse(TXT_PctOpen.Text, SteadyStateOpenPct) Then SteadysStateLossData = FormJctObj.JValve.GetCVFromOpenPercent(SteadyStateOpenPct, False)
         If Not HasSteadyStateLossData Then Problems.Add("No steady-state loss value exists.")
 
         'Determine basis area
@@ -260,11 +261,11 @@ Partial Friend Class Valve_Form
 
             Case 2
                 'Use user specified area
-                BasisArea_Ft2 = CSng(CDbl(TXT_UserBaseArea.Text) * Units_Mod.Convert_To_Feet_Squared(CMB_UserBaseAreaUnits.Text))
+                If IsNumeric(TXT_UserBaseArea.Text) Then BasisArea_Ft2 = CSng(CDbl(TXT_UserBaseArea.Text) * Units_Mod.Convert_To_Feet_Squared(CMB_UserBaseAreaUnits.Text))
 
             Case 3
                 'Use user specified diameter
-                BasisArea_Ft2 = CSng(0.7853981633974483 * (CDbl(TXT_UserBaseArea.Text) * Units_Mod.Convert_To_Feet(CMB_UserBaseAreaUnits.Text)) ^ 2)
+                If IsNumeric(TXT_UserBaseArea.Text) Then BasisArea_Ft2 = CSng(0.7853981633974483 * (CDbl(TXT_UserBaseArea.Text) * Units_Mod.Convert_To_Feet(CMB_UserBaseAreaUnits.Text)) ^ 2)
 
             Case 0
                 '0 = upstream pipe
@@ -642,6 +643,7 @@ Partial Friend Class Valve_Form
                         MaxWidth = tWidth
                     End If
                 Next
+                .Dispose()
             End With
             CMB_GenericValves.DropDownWidth = MaxWidth
 
