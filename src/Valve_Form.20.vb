@@ -237,8 +237,7 @@ Partial Friend Class Valve_Form
     End Sub
 
     Private Sub BTN_XTGuide_Click(sender As Object, e As EventArgs) Handles BTN_XTGuide.Click
-        Dim NewForm As ValveXtGuide_Form
-        NewForm = New ValveXtGuide_Form
+        Using NewForm As New ValveXtGuide_Form
         NewForm.ShowDialog(Me)
         ' On cancel, the existing FD, FL and xT entries are kept.
         If NewForm.DialogResult = Windows.Forms.DialogResult.Cancel Then Exit Sub
@@ -252,6 +251,7 @@ Partial Friend Class Valve_Form
             TXT_xt.Text = ""
             If NewForm.XT > 0 Then TXT_xt.Text = ToSTR(NewForm.XT)
         End If
+        End Using
 
     End Sub
 
