@@ -289,6 +289,7 @@ Partial Friend Class Valve_Form
                         Case 4
                             msg = ValidateParameterMagnitude(txt, "xT", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 1, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo)
                     End Select
+                    txt.Dispose()
                     If msg IsNot Nothing Then
                         ShowTooltip("", msg, Nothing)
                     End If
