@@ -168,7 +168,7 @@ Partial Friend Class Valve_Form
         Dim Entry As Single
         Dim EntryText As String
 
-        Select Case eventArgs.Row
+        Select Case GRD_Constants.RowData(eventArgs.Row)
 
             Case Is < GridDataType.GridDataTypeLossConstants
 
