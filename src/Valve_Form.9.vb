@@ -258,9 +258,9 @@ Partial Friend Class Valve_Form
 
         TXT_Loss.Enabled = True
 
-        ' xt is enabled here for editions 6 and 9, but it is positioned and shown below only for
-        ' editions 6 and 20.
-        If GetAppNumber() = 6 Or GetAppNumber() = 9 Then
+        ' xt is enabled here for editions 6 and 20, the same editions that position and show it
+        ' below.
+        If GetAppNumber() = 6 Or GetAppNumber() = 20 Then
             TXT_xt.Enabled = True
         End If
 
@@ -509,7 +509,7 @@ Partial Friend Class Valve_Form
             BTN_XTHelp.Visible = True
             BTN_XTGuide.Visible = True
             ' This disable is undone only in the user-specified path, and only for editions 6 and
-            ' 9.
+            ' 20.
             TXT_xt.Enabled = False
         End If
         '-------------------
