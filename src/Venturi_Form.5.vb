@@ -549,7 +549,7 @@ Partial Friend Class Venturi_Form
 						End If
 					End If
 					
-					If .YValue(Index, 1) > GetSpecialOutputFlags(0, True) Then
+					If .YValue(Index, 3) > GetSpecialOutputFlags(0, True) Then
 						GRD_LossMultiplier.set_TextMatrix(Index, 4, ToSTR(.YValue(Index, 3)))
 					Else
 						GRD_LossMultiplier.set_TextMatrix(Index, 4, "")
