@@ -188,6 +188,8 @@ Partial Friend Class Venturi_Form
 
             If IsAutomatedSizingUsedAny() Then
                 TAB_Curve.SelectedIndex = 0
+                TAB_Curve_Graph.TabVisible = True
+                TAB_Curve_ParametersAndConstants.TabVisible = True
             Else
                 TAB_Curve.SelectedIndex = 2
             End If
@@ -338,7 +340,7 @@ Partial Friend Class Venturi_Form
 
         End Select
 
-        Cursor.Current = Cursors.Default
+        Me.Cursor = Cursors.Default
 
     End Sub
 
