@@ -385,6 +385,7 @@ Module Version
 
 		Form1 = New DBShowContent_Form
 		Form1.ShowDialog()
+		Form1.Dispose()
 
 	End Sub
 
@@ -435,6 +436,7 @@ Module Version
 		Form1.BTN_Show.Enabled = True
 		Form1.BTN_Print.Enabled = True
 		Form1.ShowDialog()
+		Form1.Dispose()
 
 	End Sub
 
