@@ -51,6 +51,8 @@ Friend Class ViscosityModel
                     mvarNumViscosityConstants = 2
                 Case 8
                     mvarNumViscosityConstants = 3
+                Case Else
+                    mvarNumViscosityConstants = 0
             End Select
             ' Only models 3, 4 and 8 carry slope data. Every other model is forced to PulpType 0,
             ' which BuildData and ParseData treat as having no slope fields.
@@ -261,9 +263,8 @@ Friend Class ViscosityModel
         ' Two Newtonian records hold only the model number, so nothing more is read from either
         ' string.
         If ScenarioViscModelType = 0 And ParentViscModelType = 0 Then Return LocalDataString
-        ' From here LocalDataString is rebuilt from the fields after the model number, each one
+        ' From here the fields after the model number are appended to LocalDataString, each one
         ' prefixed with a comma.
-        LocalDataString = ""
 
         If ScenarioViscModelType <> ParentViscModelType Then                          ' different model type.....data all comes from the scenario
             If ScenarioViscModelType <> 0 Then
@@ -419,15 +420,6 @@ Friend Class ViscosityModel
 
 
                 End If
-            End If
-
-            If ParentViscModelType <> 0 Then
-                For I = 2 To 3
-                    Call ModelFileRead_Mod.GetStringData(ParentString, ParentPos, SepType, ParentScanString, ParentNumViscConst, True)
-                Next I
-
-                ParentNumViscConst = CommonNumbers.CInteger(ParentScanString, False)
-
             End If
 
             If ActionType = 4 Then GlobalDeclarations.PipeObj(0).SetDataOrigin(ModelOrigin, ScenarioName)
@@ -592,7 +584,7 @@ out_GetViscosityText:
             Case 8  'Herschel-Bulkley
                 If UnitsExist(mvarViscosityConstantUnits(1)) Then KHerschelBulkleySolver = mvarViscosityConstant(1) * Convert_To_lbm_p_sec_ft(mvarViscosityConstantUnits(1))
                 If (mvarViscosityConstant(2)) > 0 Then nHerschelBulkleySolver = mvarViscosityConstant(2)
-                If UnitsExist(mvarViscosityConstantUnits(2)) Then SyHerschelBulkleySolver = CSng(ConvertPressure(mvarViscosityConstant(3), mvarViscosityConstantUnits(2), "", -1) / 0.0002158399718807119)
+                If UnitsExist(mvarViscosityConstantUnits(3)) Then SyHerschelBulkleySolver = CSng(ConvertPressure(mvarViscosityConstant(3), mvarViscosityConstantUnits(3), "", -1) / 0.0002158399718807119)
 
         End Select
     End Sub
@@ -639,6 +631,9 @@ out_GetViscosityText:
         objTo = OtherViscData
 
         If PulpType <> objTo.PulpType Then
+            IsEquivalentTo = False
+            Exit Function
+        ElseIf mvarViscosityModel <> objTo.mvarViscosityModel Then
             IsEquivalentTo = False
             Exit Function
         ElseIf mvarNumViscosityConstants <> objTo.mvarNumViscosityConstants Then
