@@ -32,6 +32,7 @@ Partial Friend Class VisualReportControl_Form
                     ' A ShowOnVR of -1 means no report setting was saved; data labels are turned
                     ' on for it.
                     If JctObj(showval).ShowOnVR = -1 Then
+                        flags = 0
                         PutBit(1, 4, flags)
                     Else
                         showstr = ""
@@ -120,6 +121,7 @@ Partial Friend Class VisualReportControl_Form
 
                 If PipeObj(showval).ShowOnVR = -1 Or ResetToWorkspace Then
                     If PipeObj(showval).ShowOnVR = -1 Then
+                        flags = 0
                         PutBit(1, 4, flags)
                     Else
                         showstr = ""
