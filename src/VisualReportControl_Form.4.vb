@@ -383,7 +383,9 @@ Partial Class VisualReportControl_Form
 
         If OriginalValue < 1 Then
             characterCount = 0
-            If Not OriginalValue.ToString.IndexOf(GlobalDeclarations.DecimalSymbol) < 0 Then
+            If OriginalValue.ToString.IndexOf("E-") >= 0 Then
+                characterCount = CInt(OriginalValue.ToString.Substring(OriginalValue.ToString.IndexOf("E-") + 2)) - 1
+            ElseIf Not OriginalValue.ToString.IndexOf(GlobalDeclarations.DecimalSymbol) < 0 Then
                 For Each currentDigit As Char In OriginalValue.ToString.Substring(OriginalValue.ToString.IndexOf(GlobalDeclarations.DecimalSymbol) + 1)
                     If CInt(currentDigit.ToString) = 0 Then
                         characterCount = characterCount + 1
@@ -560,7 +562,7 @@ Partial Class VisualReportControl_Form
             Min = Max
         End If
 
-        If Not transFileLeftOpen Then
+        If InOutType = Graphics.VRModeEnum.ModeTransientOutput And Not transFileLeftOpen Then
             TransOutFile.CloseFile(False)
         End If
     End Sub
