@@ -633,7 +633,7 @@ Partial Friend Class VisualReportControl_Form
                 'get to position calculate total simbols for spaces in one Part
                 Pos = 0
                 For SelectCount = 1 To LocalTabStop - 1
-                    Pos = Strout.IndexOf(" ", Pos)
+                    Pos = Strout.IndexOf(" ", If(SelectCount = 1, 0, Pos + 1))
                 Next
 
                 'separte string one for position
