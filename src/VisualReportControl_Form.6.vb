@@ -251,7 +251,7 @@ Partial Friend Class VisualReportControl_Form
                 chkPipeData.Width = chkPipeData.Parent.Width - chkPipeData.Left
                 txtSearchP.Left = chkwidth
                 txtSearchP.Width = ChkPipeNum.Left - chkwidth * 2
-                txtSearchJ.AFTTextBoxSearch1.AFTEmptyText = "<Filter Junctions>"
+                txtSearchP.AFTEmptyText = "<Filter Pipes>"
 
                 BTN_WorkSpcPipe.Left = txtSearchP.Left
                 BTN_WorkSpcPipe.Width = txtSearchP.Width
@@ -305,7 +305,7 @@ Partial Friend Class VisualReportControl_Form
         Try
 
             ' Only vertical centring is set, so the name text keeps left alignment.
-            Dim fmt As New StringFormat()
+            Using fmt As New StringFormat()
             fmt.LineAlignment = StringAlignment.Center ' Vertical Allignment
 
             Select Case e.Col
@@ -364,6 +364,7 @@ Partial Friend Class VisualReportControl_Form
                     End If
 
             End Select
+            End Using
         Catch ex As Exception
 
         End Try
