@@ -70,7 +70,7 @@ Partial Class VisualReportControl_Form
                     ' must reach at least that index.
                     LoadParamGridGroupFromParamObject("Pipe Transient Parameters", OutputParamGroupEnum.paramGroupPipeTransient, 198, ComponentData.PipeTransOutputParams, False, True)
                     If SSLEnabled = True Then
-                        LoadParamGridGroupFromParamObject("Pipe Transient Slurry Parameters", OutputParamGroupEnum.paramGroupPipeTransient, 90, ComponentData.SlurryTransOutputParams, False, True)
+                        LoadParamGridGroupFromParamObject("Pipe Transient Slurry Parameters", OutputParamGroupEnum.paramGroupSlurryTransient, 90, ComponentData.SlurryTransOutputParams, False, True)
                     End If
                     LoadParamGridGroupFromParamObject("Common Junction Transient Parameters", OutputParamGroupEnum.paramGroupJctTransient, 70, ComponentData.JctTransOutputParams, False, False)
                     LoadParamGridGroupFromParamObject(PmpJctText & " Transient Parameters", OutputParamGroupEnum.paramGroupPmpTransient, 55, ComponentData.PumpTransSumOutputParams, False, False)
