@@ -434,8 +434,11 @@ Partial Friend Class VisualReportControl_Form
                 DelimFound = 0
 
                 For TabPointer = 1 To LocalTabStop - 1
-                    DelimFound = TestStr.IndexOf(" ", DelimFound)
+                    DelimFound = TestStr.IndexOf(" ", If(TabPointer = 1, 0, DelimFound + 1))
+                    If DelimFound < 0 Then Exit For
                 Next
+
+                If DelimFound < 0 Then Continue For
 
                 If LocalTabStop > 0 Then
                     FirstStr = TestStr.Substring(0, DelimFound)
