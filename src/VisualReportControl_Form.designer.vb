@@ -2446,7 +2446,7 @@ Partial Class VisualReportControl_Form
         Me.AcceptButton = Me.BTN_Show
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me.BTN_DefaultLocation
+        Me.CancelButton = Me.BTN_Cancel
         Me.ClientSize = New System.Drawing.Size(1191, 641)
         Me.ControlBox = False
         Me.Controls.Add(Me.FRM_Animate)
