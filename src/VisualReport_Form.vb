@@ -526,6 +526,7 @@ Partial Friend Class VisualReport_Form
                         .ShowAnnotation(DiagramVR, GoCurrentAnnotation)
                         AnnotationResult = .ShowDialog
                     End With
+                    AnnotationEditor.Dispose()
                     ' Z-orders are rebuilt after the dialog, whatever its result.
                     ComponentData.AnnotationMgr.SetZorders()
                 Case GlobalDeclarations.visualReportModeEnum.visualreportModeNone
@@ -737,7 +738,7 @@ Partial Friend Class VisualReport_Form
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' With the start point to the left of the pointer, only objects fully inside the
             ' rectangle are selected. Otherwise any object the rectangle touches is selected.
-            If StartPoint.X < e.X Then
+            If StartPoint.X < point.X Then
                 DiagramVR.SelectInRectangleStyle = Northwoods.Go.GoPickInRectangleStyle.SelectableOnlyContained
             Else
                 DiagramVR.SelectInRectangleStyle = Northwoods.Go.GoPickInRectangleStyle.SelectableOnlyIntersects
