@@ -288,7 +288,7 @@ Friend Class WkspcScaleFlip_Form
 
         ' Non-numeric text and values outside 5 to 400 fall back to 100. CInt rounds a decimal
         ' entry, e.g. "12.5" becomes 12.
-        If IsNumeric(TextBox1.Text) Then
+        If IsNumeric(TextBox1.Text) AndAlso Math.Abs(CDbl(TextBox1.Text)) < Integer.MaxValue Then
             TextBox1.Text = CInt(TextBox1.Text)
             If CInt(TextBox1.Text) < 5 Or CInt(TextBox1.Text) > 400 Then TextBox1.Text = "100" 'Give a default value
         Else
