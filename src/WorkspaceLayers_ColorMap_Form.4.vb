@@ -466,9 +466,9 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         Next
 
         ' The search for the header starts one row above the last row. So this needs at least one
-        ' child row under the new header. If every parameter was filtered out, the last row is the
-        ' header itself, and the search moves on to the previous group's header.
-        GRD_AvailableParameters.Cell(CellPropertySettings.flexcpChecked, GetGroupHeaderRowFromChildRow(GRD_AvailableParameters, GRD_AvailableParameters.Rows - 1), 0) = CheckEnum.None
+        ' child row under the new header. If every parameter was filtered out, there is no child
+        ' row, so the header check is left as it is.
+        If dictTempResults.Count > 0 Then GRD_AvailableParameters.Cell(CellPropertySettings.flexcpChecked, GetGroupHeaderRowFromChildRow(GRD_AvailableParameters, GRD_AvailableParameters.Rows - 1), 0) = CheckEnum.None
 
         ' Once the object count passes, the group is recorded as available even when NumParams is
         ' 0 or every parameter was filtered out.
