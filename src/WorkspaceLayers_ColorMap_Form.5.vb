@@ -74,7 +74,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 	
 	Private Sub GRD_ColorMap_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_ColorMap.AfterEdit
         ' Rows includes the heading row.
-        If GRD_ColorMap.Rows >= 1 Then
+        If GRD_ColorMap.Rows > 2 Then
             BTN_ReverseColorSpread.Enabled = True
         Else
             BTN_ReverseColorSpread.Enabled = False
