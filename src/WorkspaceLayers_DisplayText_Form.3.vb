@@ -228,14 +228,18 @@ Partial Class WorkspaceLayers_DisplayText_Form
                     Continue For
                 End If
                 If sortedAvailableList.ContainsKey(OutputParam.OutputCtrlName) Then
-                    ' A second parameter with an already used control name gets a key with a
-                    ' trailing space, so SortedList.Add does not throw on the duplicate and both
-                    ' rows still appear. The pair is also logged below.
-                    sortedAvailableList.Add(OutputParam.OutputCtrlName & " ", GroupEnum & "|" & i.ToString)
+                    ' A parameter with an already used control name gets a key with trailing
+                    ' spaces until it is unique, so SortedList.Add does not throw on the duplicate
+                    ' and all rows still appear. The pair is also logged below.
+                    Dim dupKey As String = OutputParam.OutputCtrlName & " "
+                    Do While sortedAvailableList.ContainsKey(dupKey)
+                        dupKey &= " "
+                    Loop
+                    sortedAvailableList.Add(dupKey, GroupEnum & "|" & i.ToString)
                     duplicateparameterList.Add(OutputParam.OutputCtrlName & "|" & GroupEnum & "|" & i.ToString)
                     ' The unit list must use exactly the same key as the available list, because
                     ' units are looked up later by that key.
-                    sortedUnitList.Add(OutputParam.OutputCtrlName & " ", OutputParam.UnitType)
+                    sortedUnitList.Add(dupKey, OutputParam.UnitType)
                 Else
                     sortedAvailableList.Add(OutputParam.OutputCtrlName, GroupEnum & "|" & i.ToString)
                     sortedUnitList.Add(OutputParam.OutputCtrlName, OutputParam.UnitType)
