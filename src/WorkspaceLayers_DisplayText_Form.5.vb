@@ -43,7 +43,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
                     End If
                 Next
 
-                GridObject.ComboList = ComboString
+                GridObject.ComboList = ComboString.TrimEnd("|"c)
             Else
                 e.Cancel = True
             End If
@@ -149,6 +149,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
                     Else
                         CellBackColor = Color.White
                         CellTextColor = Color.Black
+                        .Cell(CellPropertySettings.flexcpFontItalic, nRow, 0, nRow, .Cols - 1) = False
                     End If
                     .Cell(CellPropertySettings.flexcpBackColor, nRow, 0, nRow, .Cols - 1) = CellBackColor
                     .Cell(CellPropertySettings.flexcpForeColor, nRow, 0, nRow, .Cols - 1) = CellTextColor
@@ -199,7 +200,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
     Private Sub GRD_PipeSelections_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GRD_SelectedParameters.KeyDown
         If e.Control Then
             CtrlPressed = True
-        ElseIf e.KeyCode = Keys.LShiftKey Or e.KeyCode = Keys.RShiftKey Then
+        ElseIf e.KeyCode = Keys.ShiftKey Then
             ShiftPressed = True
         End If
     End Sub
@@ -217,7 +218,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
 
     Private Sub GRD_PipeSelections_MouseEnterCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SelectedParameters.MouseEnterCell
 
-        If Not e.Row = MouseRow_AvailableParams Then
+        If Not (e.Row = MouseRow_Selections AndAlso TTGrid Is GRD_SelectedParameters) Then
             'stop timer when mouse enters a different cell
             TIM_Tooltip.Stop()
             ' Any open hint is hidden and the timer restarted, so a tooltip appears only after the
@@ -407,7 +408,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
     End Sub
 
     Private Sub PreferredUnits()
-        Dim Form As New ApplyUnits_Form
+        Using Form As New ApplyUnits_Form
 
         Form.LoadPreferredUnits()
         Form.ShowDialog()
@@ -431,6 +432,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
                 Next
             Next
         End With
+        End Using
 
         SelectedParametersChanged()
     End Sub
