@@ -277,7 +277,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
                     NewNode.Checked = True
                 Else
 
-                    If Workspace_Layers_Module.DisplayTextSpecByLayer(Me.CurrentLayerRow.LayerID).AppliedPipeTags.ContainsKey(GlobalDeclarations.PipeObj(PipeCtr).Number) Then
+                    If Workspace_Layers_Module.DisplayTextSpecByLayer.ContainsKey(Me.CurrentLayerRow.LayerID) AndAlso Workspace_Layers_Module.DisplayTextSpecByLayer(Me.CurrentLayerRow.LayerID).AppliedPipeTags.ContainsKey(GlobalDeclarations.PipeObj(PipeCtr).Number) Then
                         NewNode.Checked = True
                     End If
                 End If
@@ -298,7 +298,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
         ' hidden unless listing from all scenarios is on.
         For Each Entry As Integer In PipeTags
             NewNode = Me.TreeList_Pipes.Nodes.Add()
-            NewNode.Checked = Workspace_Layers_Module.DisplayTextSpecByLayer(Me.CurrentLayerRow.LayerID).AppliedPipeTags.ContainsKey(Entry)
+            NewNode.Checked = Workspace_Layers_Module.DisplayTextSpecByLayer.ContainsKey(Me.CurrentLayerRow.LayerID) AndAlso Workspace_Layers_Module.DisplayTextSpecByLayer(Me.CurrentLayerRow.LayerID).AppliedPipeTags.ContainsKey(Entry)
             NewNode.SetValue(cl_PipeName, Entry & "    <Pipe>")
             NewNode.SetValue(cl_PipeTag, Entry)
             NewNode.SetValue(cl_PipeIndex, 0)
@@ -340,7 +340,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
                     NewNode.Checked = True
                 Else
 
-                    If Workspace_Layers_Module.DisplayTextSpecByLayer(Me.CurrentLayerRow.LayerID).AppliedJctTags.ContainsKey(GlobalDeclarations.JctObj(JctCtr).Number) Then
+                    If Workspace_Layers_Module.DisplayTextSpecByLayer.ContainsKey(Me.CurrentLayerRow.LayerID) AndAlso Workspace_Layers_Module.DisplayTextSpecByLayer(Me.CurrentLayerRow.LayerID).AppliedJctTags.ContainsKey(GlobalDeclarations.JctObj(JctCtr).Number) Then
                         NewNode.Checked = True
                     End If
                 End If
@@ -359,7 +359,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
 
         For Each Entry As Integer In JctTags
             NewNode = Me.TreeList_Jcts.Nodes.Add()
-            NewNode.Checked = Workspace_Layers_Module.DisplayTextSpecByLayer(Me.CurrentLayerRow.LayerID).AppliedJctTags.ContainsKey(Entry)
+            NewNode.Checked = Workspace_Layers_Module.DisplayTextSpecByLayer.ContainsKey(Me.CurrentLayerRow.LayerID) AndAlso Workspace_Layers_Module.DisplayTextSpecByLayer(Me.CurrentLayerRow.LayerID).AppliedJctTags.ContainsKey(Entry)
             ' The junction type text comes from the register entry found by the tag's register
             ' index.
             Dim StrJctType As String = JunctionTypeText(JctTagRegister(JctTagRegister.GetTagRegIndex(Entry)).ObjJctType)
@@ -436,7 +436,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
                     If chk_ShowOtherScenarioObjects.Checked Then
                         IsObjInCurrentScenario = True
                     Else
-                        IsObjInCurrentScenario = TagRegister.IsTagInCurrentScenario(Node.GetValue(cl_PipeTag))
+                        IsObjInCurrentScenario = TagRegister.IsTagInCurrentScenario(Node.GetValue(If(TreeList Is TreeList_Pipes, cl_PipeTag, cl_JctTag)))
                     End If
 
                     If IsObjInCurrentScenario Then TreeList.Selection.SelectNode(Node)
@@ -461,7 +461,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
                         If chk_ShowOtherScenarioObjects.Checked Then
                             IsObjInCurrentScenario = True
                         Else
-                            IsObjInCurrentScenario = TagRegister.IsTagInCurrentScenario(Node.GetValue(cl_PipeTag))
+                            IsObjInCurrentScenario = TagRegister.IsTagInCurrentScenario(Node.GetValue(If(TreeList Is TreeList_Pipes, cl_PipeTag, cl_JctTag)))
                         End If
 
                         If IsObjInCurrentScenario Then TreeList.Selection.SelectNode(Node)
@@ -687,7 +687,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
     Private Sub txt_FilterPipes_TextChanged(sender As Object, e As EventArgs) Handles txt_FilterPipes.TextChanged
         Me.TreeList_Pipes.BeginUpdate()
         For Each node As TreeListNode In Me.TreeList_Pipes.Nodes
-            If node.GetValue(cl_JctName).ToString.ToUpper.Contains(txt_FilterPipes.Text.ToUpper) Then
+            If node.GetValue(cl_PipeName).ToString.ToUpper.Contains(txt_FilterPipes.Text.ToUpper) Then
                 node.Visible = True
             Else
                 node.Visible = False
