@@ -270,7 +270,7 @@ Public Class WorkspaceLayers_ScenarioComparison_UC
                 End If
                 For index = 1 To Me.GRD_SelectScenarios.Rows - 1
                     If Me.GRD_SelectScenarios.GetCellCheck(index, 0) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-                        If ScenarioIndexRow(ScenarioSpec.ComparedScenarioIndex) <> index AndAlso ScenarioIndexRow(ComponentData.ScenarioMgr.CurrentNumber) <> index Then
+                        If (Not ScenarioIndexRow.ContainsKey(ScenarioSpec.ComparedScenarioIndex) OrElse ScenarioIndexRow(ScenarioSpec.ComparedScenarioIndex) <> index) AndAlso ScenarioIndexRow(ComponentData.ScenarioMgr.CurrentNumber) <> index Then
                             Me.GRD_SelectScenarios.SetCellCheck(index, 0, C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                         End If
                     End If
@@ -431,10 +431,12 @@ Public Class WorkspaceLayers_ScenarioComparison_UC
             Dim ComparisonTool As New ScenarioCompare_Form
             ComparisonTool.AncestralDataSelect.SetupSelectionFor(ScenarioCompareSelect_UC.ScenarioCompareMode.compareModeSibling, CompScen)
             ComparisonTool.ShowDialog()
+            ComparisonTool.Dispose()
         Else    'Open to Custom blank
             Dim ComparisonTool As New ScenarioCompare_Form
             ComparisonTool.AncestralDataSelect.SetupSelectionFor(ScenarioCompareSelect_UC.ScenarioCompareMode.compareModeCustom, -1)
             ComparisonTool.ShowDialog()
+            ComparisonTool.Dispose()
         End If
     End Sub
 
@@ -457,7 +459,7 @@ Public Class WorkspaceLayers_ScenarioComparison_UC
         ScenarioSpec.ComparisonType = LayerScenarioComparisonSpec.ComparisonMode.Explicit
 
         LoadScenarioGrid()
-        ApplyLayer()
+        EvaluateStatus()
     End Sub
 
     ''' <summary>
