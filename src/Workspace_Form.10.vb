@@ -338,6 +338,7 @@ Partial Friend Class Workspace_Form
 		rotateForm.LoadOld = Old
 
 		rotateForm.ShowDialog()
+		rotateForm.Dispose()
 	End Sub
 
 	Private Sub tb_ZoomFit_ItemClick(sender As Object, e As ItemClickEventArgs) Handles tb_ZoomFit.ItemClick
