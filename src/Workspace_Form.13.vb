@@ -196,7 +196,8 @@ Partial Class Workspace_Form
                                         Case "LPM"
                                             .JFlowKnown.FlowUnits = "liter/min"
                                         Case "MLD"
-                                            .JFlowKnown.Flow *= 1000000
+                                            .JFlowKnown.Flow = .JFlowKnown.Flow * 1000000 / 24
+                                            .JFlowKnown.FlowUnits = "liter/hr"
                                         Case "CMH"
                                             .JFlowKnown.FlowUnits = "m3/hr"
 
@@ -234,10 +235,10 @@ Partial Class Workspace_Form
 
                                 If UnitType = EPA_UnitType.Imperial Then
                                     JctObj(MaxJctIndex).JPump.FlowUnits = "gal/min"
-                                    JctObj(MaxJctIndex).JPump.FlowUnits = "feet"
+                                    JctObj(MaxJctIndex).JPump.PressureUnits = "feet"
                                 Else
                                     JctObj(MaxJctIndex).JPump.FlowUnits = "m3/hr"
-                                    JctObj(MaxJctIndex).JPump.FlowUnits = "meters"
+                                    JctObj(MaxJctIndex).JPump.PressureUnits = "meters"
                                 End If
 
                                 'add the data to the Pump CurveData 
