@@ -36,7 +36,7 @@ Partial Friend Class Workspace_Form
                         ' finds it.
                         If Not IO.File.Exists(ActualFilePath) Then
                             ActualFilePath = ProjectPathName & "\" & IO.Path.GetFileName(ActualFilePath)
-                            If BackgroundPicture.Img Is Nothing Then BackgroundPicture.Img = New Bitmap(0, 0)
+                            If BackgroundPicture.Img Is Nothing Then BackgroundPicture.Img = New Bitmap(ActualFilePath)
                         Else
                             ' The bitmap is only created when none is held yet, so an image
                             ' already loaded is kept and only its path is updated.
@@ -127,6 +127,7 @@ Partial Friend Class Workspace_Form
         End With
 
         ToolFrm.ShowDialog()
+        ToolFrm.Dispose()
 
     End Sub
     Friend Sub BTN_CloseWizard_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
