@@ -385,7 +385,6 @@ Partial Friend Class Workspace_Form
                             End If
 
                         Else
-                            EnactAnnotationSelection(sel, My.Computer.Keyboard.ShiftKeyDown Or My.Computer.Keyboard.CtrlKeyDown)
                             If My.Computer.Keyboard.ShiftKeyDown Or My.Computer.Keyboard.CtrlKeyDown Then
                                 'do nothing band
 
@@ -393,6 +392,7 @@ Partial Friend Class Workspace_Form
                                 'dont empty selection as keep track of objects selected
                                 DiagramWS.Selection.Clear()
                             End If
+                            EnactAnnotationSelection(sel, My.Computer.Keyboard.ShiftKeyDown Or My.Computer.Keyboard.CtrlKeyDown)
                             ShowLockState = ShowLockStateEnum.Selected      'set this to show the lock state of the object pointed at
 
                             ' Annotation types are never added here; their selection goes through
@@ -692,20 +692,26 @@ Partial Friend Class Workspace_Form
 
                                     End If
                                     Dim SourceLinksEnum As GoNodeLinkEnumerator = myAFTView_Junction.DestinationLinks.GetEnumerator
+                                    Dim SourceLinksList As New List(Of AFTView_Pipe)
 
                                     Do While SourceLinksEnum.MoveNext
-                                        link = CType(SourceLinksEnum.Current, AFTView_Pipe)
+                                        SourceLinksList.Add(CType(SourceLinksEnum.Current, AFTView_Pipe))
+                                    Loop
+                                    For Each link In SourceLinksList
                                         myAFTView_Junction.Port.RemoveLink(link)
                                         'set the parents to nothing
                                         link.FromPort = Nothing
-                                    Loop
+                                    Next
                                     Dim DestinationLinksEnum As GoNodeLinkEnumerator = myAFTView_Junction.SourceLinks.GetEnumerator
+                                    Dim DestinationLinksList As New List(Of AFTView_Pipe)
                                     Do While DestinationLinksEnum.MoveNext
-                                        link = CType(DestinationLinksEnum.Current, AFTView_Pipe)
+                                        DestinationLinksList.Add(CType(DestinationLinksEnum.Current, AFTView_Pipe))
+                                    Loop
+                                    For Each link In DestinationLinksList
                                         myAFTView_Junction.Port.RemoveLink(link)
                                         'set the parents to nothing
                                         link.ToPort = Nothing
-                                    Loop
+                                    Next
                                 End If
                             Loop
 
