@@ -516,6 +516,7 @@ Partial Friend Class Workspace_Form
             Form.Initialize({Annot})
             Form.StartPosition = FormStartPosition.CenterScreen
             Form.ShowDialog()
+            Form.Dispose()
         End If
     End Sub
 
