@@ -135,7 +135,7 @@ Partial Friend Class Workspace_Form
             ' When this check passes or an error comes back, the last pipe in the array is removed
             ' and the array shrinks by one. At zero the array is not resized.
             ModelChangeEffect(-1, True, ErrorFlagreturn)
-            If Not PipeSegmentTooSmall(PipeIndex) Or ErrorFlagreturn Then
+            If PipeSegmentTooSmall(PipeIndex) Or ErrorFlagreturn Then
                 PipeTagRegister.DeleteTag(PipeObj(MaxPipeIndex).Number, _
                                           ScenarioMgr.CurrentPathName, False)
                 PipeObj(MaxPipeIndex) = Nothing
@@ -154,7 +154,7 @@ Partial Friend Class Workspace_Form
 
         If Me.WorkspaceMode = workspaceModeEnum.workspaceModeDrawSinglePipe Or Me.WorkspaceMode = workspaceModeEnum.workspaceModeDrawMultiplePipe Then
             ModelChangeEffect(-1, True, ErrorFlagreturn)
-            If Not PipeSegmentTooSmall(PipeIndex) Or ErrorFlagreturn Then
+            If PipeSegmentTooSmall(PipeIndex) Or ErrorFlagreturn Then
                 PipeTagRegister.DeleteTag(PipeObj(MaxPipeIndex).Number, _
                                           ScenarioMgr.CurrentPathName, False)
                 PipeObj(MaxPipeIndex) = Nothing
@@ -324,7 +324,7 @@ Partial Friend Class Workspace_Form
     Friend Sub SaveLastWorkspaceView(Optional ByRef UseScrollTag As Boolean = False)
 
         If Not DiagramWS.LastDocPosition.Equals(DiagramWS.DocPosition) Then DiagramWS.LastDocPosition = DiagramWS.DocPosition
-        If DiagramWS.LastDocScale = DiagramWS.DocScale Then DiagramWS.LastDocScale = DiagramWS.DocScale
+        If DiagramWS.LastDocScale <> DiagramWS.DocScale Then DiagramWS.LastDocScale = DiagramWS.DocScale
         If Not SaveLastViewFlag Then Exit Sub
     End Sub
     Friend Sub RestoreLastWorkspaceView()
@@ -364,8 +364,8 @@ Partial Friend Class Workspace_Form
                                      ByRef LastWorkspaceYValue As Single, _
                                      ByRef LastZoom As Single)
 
-        LastWorkspaceXValue = DiagramWS.DocumentTopLeft.X
-        LastWorkspaceYValue = DiagramWS.DocumentTopLeft.Y
+        LastWorkspaceXValue = DiagramWS.DocPosition.X
+        LastWorkspaceYValue = DiagramWS.DocPosition.Y
         ' The zoom is stored as a scale, not a percent, which matches the factor of 100 used when
         ' it is restored.
         LastZoom = DiagramWS.DocScale
@@ -404,6 +404,7 @@ Partial Friend Class Workspace_Form
                         ' vertex before checking whether it is the pipe's last point.
                         vertIndex += 1
                         splitpoint = p2
+                        UseVertex = True
                         If vertIndex = x.RealLink.PointsCount - 1 Then
                             Return False
                         Else
