@@ -246,6 +246,13 @@ Partial Friend Class Workspace_Form
                 End If
             Else 'generate ratio from old pipe length and new length(entered on forms)
                 'determine lengths and interpolate length using ratio
+                If PipeAHasUpstreamJunction Then
+                    If UnitsExist(PipeB.ElevationUnits) Then
+                        ElevSegment(0) = UpstreamJunctionElev * Convert_From_Feet(PipeB.ElevationUnits)
+                    Else
+                        ElevSegment(0) = UpstreamJunctionElev
+                    End If
+                End If
                 For i = 1 To NumLengthSegments
                     'compute length in pipe b 
                     If (lengthcounter + LengthSegment(i)) < NewLength Then
@@ -260,14 +267,14 @@ Partial Friend Class Workspace_Form
                         diff = LengthSegment(i) - seglengthA
                         ratio = seglengthA / LengthSegment(i)
                         'set elevation
-                        If (i - 1) <> 0 Then
+                        If (i - 1) <> 0 Or PipeAHasUpstreamJunction Then
                             elevDelta = ElevSegment(i) - ElevSegment(i - 1)
                         Else
                             elevDelta = 0.0!
                         End If
-                        ' When the split falls inside the first segment, ElevSegment(0) was never
-                        ' filled and so is 0, and elevDelta is 0 too. The junction and PipeB's new
-                        ' end elevation are then set to 0.
+                        ' When the split falls inside the first segment, ElevSegment(0) holds the
+                        ' upstream junction elevation. Without an upstream junction it is 0 and
+                        ' elevDelta is 0 too, so the junction and PipeB's new end elevation are 0.
                         JctObj(NewJctIndex).Elevation = ElevSegment(i - 1) + (elevDelta * ratio)
                         JctObj(NewJctIndex).ElevationUnits = PipeB.ElevationUnits
                         PipeB.AddLengthSegment(seglengthA, ElevSegment(i - 1) + (elevDelta * ratio))
