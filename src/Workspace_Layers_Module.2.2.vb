@@ -136,7 +136,7 @@ Partial Module Workspace_Layers_Module
             TempFonts = Parts(DataField.LegendFont).Split(","c)
             LegendFont = New Drawing.Font(TempFonts(0), CSingle(TempFonts(1), True, False), CType(CInt(TempFonts(2)), FontStyle))
             Dim TempLocation As String() = Parts(DataField.TitleLocation).Split(","c)
-            TitleLocation = New PointF(CSng(TempLocation(0)), CSng(TempLocation(1)))
+            TitleLocation = New PointF(CSingle(TempLocation(0), True, False), CSingle(TempLocation(1), True, False))
             TempLocation = Parts(DataField.LegendLocation).Split(","c)
             LegendLocation = New PointF(CSingle(TempLocation(0), True, False), CSingle(TempLocation(1), True, False))
 
