@@ -116,6 +116,8 @@ Partial Module Workspace_Layers_Module
                 For Each LayerSetting As Workspace_Layers_DS.LayerSettingPipesJunctionsCombinedRow In WorkspaceLayersDS.LayerSettingPipesJunctionsCombined.Rows
                     'set diameter cutoff for variance
                     If LayerSetting.ObjectType = LayerObjectTypeEnum.LayerObjectTypePipe Then
+                        MinDiameter = WorkspacePref.MinDiameter
+                        MaxDiameter = WorkspacePref.MaxDiameter
                         If LayerSetting.CustomVarianceEnabled = True Then
                             Try
                                 Dim TempMinDiameter As Double = CDouble(LayerSetting.VarianceMinimumDiameter)
@@ -123,7 +125,7 @@ Partial Module Workspace_Layers_Module
                                 ' A custom range is used only when units are chosen and max
                                 ' exceeds min. Otherwise the preference range stays in effect.
                                 ' A failed conversion is swallowed and also leaves the
-                                ' previous range.
+                                ' preference range.
                                 If LayerSetting.VarianceDiameterUnits <> ComponentData.PARAMETER_UNITTYPE_FOR_NONE_CHOICE AndAlso TempMaxDiameter > TempMinDiameter Then
                                     MinDiameter = Units_Mod.Convert_To_Feet(LayerSetting.VarianceDiameterUnits) * TempMinDiameter
                                     MaxDiameter = Units_Mod.Convert_To_Feet(LayerSetting.VarianceDiameterUnits) * TempMaxDiameter
@@ -306,6 +308,7 @@ Partial Module Workspace_Layers_Module
         Else
             Return ParamValidEnum.ParamInvalid
         End If
+        Return ParamValidEnum.ParamInvalid
     End Function
 
     ''' <summary>
