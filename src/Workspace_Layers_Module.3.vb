@@ -109,7 +109,7 @@ Partial Module Workspace_Layers_Module
                     DisplayTextSpecByLayer(ObjNameLayerID).JunctionParameterCombinations.Add(New ParameterCombination(NewParam))
                     LayerUpdateSelectedTextParameters(LayerDisplayTextSyncType.CurrentAppliedObjects, ObjNameLayerID, False, False)
                 End If
-                DisplayTextSpecByLayer(ObjNameLayerID).AppliedJctTags.Add(objTag, New ObjectDisplayText(True, objTag))
+                DisplayTextSpecByLayer(ObjNameLayerID).AppliedJctTags.Add(objTag, New ObjectDisplayText(False, objTag))
             End If
         End If
 
