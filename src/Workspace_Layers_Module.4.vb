@@ -529,6 +529,9 @@ SkipToEndOfInsert3:
 
             ' Remove returns False without error when the layer has no display text spec.
             DisplayTextSpecByLayer.Remove(LayerRow.LayerID)
+            ColorMapInfoByLayer.Remove(LayerRow.LayerID)
+            ScenarioComparisonSpecByLayer.Remove(LayerRow.LayerID)
+            DesignAlertSpecByLayer.Remove(LayerRow.LayerID)
 
             LayerRow.Delete()
             WorkspaceLayersDS.AcceptChanges()
