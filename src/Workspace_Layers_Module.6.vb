@@ -276,12 +276,12 @@ Partial Module Workspace_Layers_Module
             If ImportFromExistingModel Then
                 ' We use the FQN of the object instead of the UUID, so This is what we must do for a import through the model file.
                 ' Mar 2022 - Correction to fix an issue with a spurrious Null display text spec in EVERY layer on import, fix for BUG: 10327
-                LayerDisplayTextList(tmpLayerID) = Tuple.Create(LayerDisplayTextList(tmpLayerID).Item1, $"{tmpLayerID.ToString}=0|:")
+                LayerDisplayTextList(tmpLayerID) = Tuple.Create(If(LayerDisplayTextList(tmpLayerID)?.Item1, ":"), $"{tmpLayerID.ToString}=0|:")
             Else
                 If OldToNewLayerIDs.Keys.Count > 0 AndAlso OldToNewLayerIDs.Keys.Contains(tmpLayerID) Then LayerDataLine = OldToNewLayerIDs(tmpLayerID).ToString
                 ModelFileRead_Mod.GetInputLine(LayerDataLine, NumLines, LineFromFile, ErrLocation)
                 If NumLines > 0 Then
-                    LayerDisplayTextList(tmpLayerID) = Tuple.Create(LayerDisplayTextList(tmpLayerID).Item1, LineFromFile)
+                    LayerDisplayTextList(tmpLayerID) = Tuple.Create(If(LayerDisplayTextList(tmpLayerID)?.Item1, ":"), LineFromFile)
                 End If
             End If
         Next
@@ -293,14 +293,14 @@ Partial Module Workspace_Layers_Module
 
         If NewToOldLayerIDs.Keys.Count > 0 Then
             For i = 0 To OldToNewLayerIDs.Keys.Count - 1
-                For iPipe = 1 To PipeObj.Length - 1
+                For iPipe = 1 To If(PipeObj Is Nothing, 0, PipeObj.Length - 1)
                     If PipeObj(iPipe) Is Nothing Then Continue For
 
                     If DisplayTextSpecByLayer.Keys.Contains(NewToOldLayerIDs(NewToOldLayerIDs.Keys(i))) Then
                         DisplayTextSpecByLayer(NewToOldLayerIDs(NewToOldLayerIDs.Keys(i))).AppliedPipeTags.Add(PipeObj(iPipe).Number, New ObjectDisplayText(True, PipeObj(iPipe).Number))
                     End If
                 Next
-                For iJct = 1 To JctObj.Length - 1
+                For iJct = 1 To If(JctObj Is Nothing, 0, JctObj.Length - 1)
                     If JctObj(iJct) Is Nothing Then Continue For
 
                     If DisplayTextSpecByLayer.Keys.Contains(NewToOldLayerIDs(NewToOldLayerIDs.Keys(i))) Then
