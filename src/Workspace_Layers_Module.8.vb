@@ -174,7 +174,7 @@ Partial Module Workspace_Layers_Module
                     Me.AppliedPipeTags.Add(TagStr, New ObjectDisplayText(True, TagStr))
                 Next
                 For Each TagStr In GetAllJctTagsInLayer(LayerID)
-                    Me.AppliedJctTags.Add(TagStr, New ObjectDisplayText(True, TagStr))
+                    Me.AppliedJctTags.Add(TagStr, New ObjectDisplayText(False, TagStr))
                 Next
             Else
                 For Each TagStr In PipeTagStrs
@@ -315,7 +315,7 @@ Partial Module Workspace_Layers_Module
                 Me.LayerStates.Add(CInt(SnapAsStrAry(ii)), Tuple.Create(Of Boolean, Boolean)(CBool(SnapAsStrAry(ii + 1)), CBool(SnapAsStrAry(ii + 2))))
                 ii += 3
             Next
-            Me.WorkspaceLocation = Tuple.Create(Of PointF, Single)(New PointF(CSng(SnapAsStrAry(ii)), CSng(SnapAsStrAry(ii + 1))), CSng(SnapAsStrAry(ii + 2)))
+            Me.WorkspaceLocation = Tuple.Create(Of PointF, Single)(New PointF(Single.Parse(SnapAsStrAry(ii), Globalization.CultureInfo.InvariantCulture), Single.Parse(SnapAsStrAry(ii + 1), Globalization.CultureInfo.InvariantCulture)), Single.Parse(SnapAsStrAry(ii + 2), Globalization.CultureInfo.InvariantCulture))
             Me.UseWorkspaceInfo = CBool(SnapAsStrAry(ii + 3))
 
             'PresetID
@@ -474,7 +474,7 @@ Partial Module Workspace_Layers_Module
             For Each ID In Me.LayerStates.Keys
                 sb.Append(ID & "," & Me.LayerStates(ID).Item1 & "," & Me.LayerStates(ID).Item2 & ",")
             Next
-            sb.Append(Me.WorkspaceLocation.Item1.X & "," & Me.WorkspaceLocation.Item1.Y & "," & Me.WorkspaceLocation.Item2 & ",")
+            sb.Append(Me.WorkspaceLocation.Item1.X.ToString(Globalization.CultureInfo.InvariantCulture) & "," & Me.WorkspaceLocation.Item1.Y.ToString(Globalization.CultureInfo.InvariantCulture) & "," & Me.WorkspaceLocation.Item2.ToString(Globalization.CultureInfo.InvariantCulture) & ",")
             sb.Append(Me.UseWorkspaceLocation & ",")
             sb.Append(Me.PresetID)
             Return sb.ToString
