@@ -159,7 +159,7 @@ Partial Module Workspace_Layers_Module
                             ' no such row is found.
                             Dim sourceptag As Integer = PipeObj(pindx).SourcePipeNumber
                             sourcepindx = Workspace_Mod.PipeIndexFromTag(sourceptag)
-                            If sourcepindx > 0 And sourcepindx < GlobalDeclarations.MaxPipeIndex Then
+                            If sourcepindx > 0 And sourcepindx <= GlobalDeclarations.MaxPipeIndex Then
                                 ObjRowUnMapped = WorkspaceLayersDS.LayerObject.FindByLayerIDLayerObjectTypeLayerObjectTag(LayerRow.LayerID, CInt(ComponentData.objtypesEnum.objtypePipe), sourceptag)
                             End If
                             If ObjRowUnMapped IsNot Nothing Then
@@ -243,7 +243,7 @@ Partial Module Workspace_Layers_Module
                             Dim sourcepindx As Integer = 0
                             Dim sourceptag As Integer = JctObj(pindx).SourceJctNumber
                             sourcepindx = Workspace_Mod.JctIndexFromTag(sourceptag)
-                            If sourcepindx > 0 And sourcepindx < GlobalDeclarations.MaxJctIndex Then
+                            If sourcepindx > 0 And sourcepindx <= GlobalDeclarations.MaxJctIndex Then
                                 ObjRowUnMapped = WorkspaceLayersDS.LayerObject.FindByLayerIDLayerObjectTypeLayerObjectTag(LayerRow.LayerID, CInt(ComponentData.objtypesEnum.objtypeJct), sourceptag)
                             End If
                             If ObjRowUnMapped IsNot Nothing Then
@@ -251,7 +251,11 @@ Partial Module Workspace_Layers_Module
                                 NewRow.Size = ObjRowUnMapped.Size
                                 NewRow.Visible = ObjRowUnMapped.Visible
                             Else
-                                NewRow.Color = LayerSettingsRow.JunctionColor
+                                If LayerSettingsRow.JunctionColor = -1 Then
+                                    NewRow.Color = ColorTranslator.ToOle(ToolboxData(JctObj(Workspace_Mod.JctIndexFromTag(JTag)).JctType).UserDefaultColor)
+                                Else
+                                    NewRow.Color = LayerSettingsRow.JunctionColor
+                                End If
                                 NewRow.Size = LayerSettingsRow.JunctionSize
                                 NewRow.Visible = True
                             End If
