@@ -33,6 +33,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
             SettingsSave(False)
 
         End If
+        TempSelectSpecial_Form.Dispose()
     End Sub
 
     Private Sub tb_JunctionsSpecial_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles tb_JunctionsSpecial.Click
@@ -64,6 +65,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
             Next
             SettingsSave(False)
         End If
+        TempSelectSpecial_Form.Dispose()
     End Sub
 
     ''' <summary>
@@ -368,7 +370,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                 LayerObjectRow.LayerObjectType = ObjectLayerLibrary.LayOBJ_Junction
                 ' Each saved row is keyed by layer, object type and tag. The rows found earlier
                 ' were deleted first so these added rows do not clash with that key.
-                LayerObjectRow.LayerObjectTag = CInt(Jct.GetValue(cl_PipeTag))
+                LayerObjectRow.LayerObjectTag = CInt(Jct.GetValue(cl_JctTag))
                 LayerObjectRow.Size = CInt(Jct.GetValue(cl_JctSize))
                 LayerObjectRow.Color = ColorTranslator.ToOle(Jct.GetValue(cl_JctColor))
                 LayerObjectRow.Visible = CBool(Jct.GetValue(cl_JctVisibility))
