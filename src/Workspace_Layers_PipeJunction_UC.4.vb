@@ -527,8 +527,15 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                             ' user requested default color
                             Dim tag As Integer = CInt(node.GetValue(cl_JctTag))
                             Dim defaultcolor As Color
-                            Dim index As Integer = JctIndexFromTag(tag)
-                            Dim type As Integer = JctObj(index).JctType
+                            Dim index As Integer
+                            Dim type As Integer
+                            If CInt(node.GetValue(cl_JctIndex)) > 0 Then
+                                index = JctIndexFromTag(tag)
+                                type = JctObj(index).JctType
+                            Else
+                                ' junction from another scenario: type comes from the tag register
+                                type = CInt(JctTagRegister(JctTagRegister.GetTagRegIndex(tag)).ObjJctType)
+                            End If
                             defaultcolor = ToolboxData(type).UserDefaultColor
                             node.SetValue(cl_JctColor, defaultcolor)
 
