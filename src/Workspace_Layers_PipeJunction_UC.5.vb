@@ -112,7 +112,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
     End Sub
 
     ''' <summary>
-    ''' Only the hovered node is recorded here. No repaint is requested.
+    ''' The hovered node is recorded here and the list is repainted so the highlight follows it.
     ''' </summary>
     Private Sub TreeList_MouseMove(sender As Object, e As MouseEventArgs) Handles TreeList_Jcts.MouseMove, TreeList_Pipes.MouseMove
         Dim tl As TreeList = sender
@@ -122,6 +122,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         Else
             hovernode = hitinfo.Node
         End If
+        tl.Invalidate()
 
 
     End Sub
@@ -150,9 +151,13 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
             If Not e.Column Is cl_JctLabelVisibility OrElse CurrentLayerRow Is Nothing OrElse Not CHK_MatchConnectedObjects.Checked Then Exit Sub
         End If
         If e.Node Is hovernode Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(229, 241, 249)), e.Bounds)
+            Using b As New SolidBrush(Color.FromArgb(229, 241, 249))
+                e.Graphics.FillRectangle(b, e.Bounds)
+            End Using
         ElseIf e.Node.IsSelected Then
-            e.Graphics.FillRectangle(New SolidBrush(TreeList_Pipes.ViewInfo.PaintAppearance.SelectedRow.BackColor), e.Bounds)
+            Using b As New SolidBrush(TreeList_Pipes.ViewInfo.PaintAppearance.SelectedRow.BackColor)
+                e.Graphics.FillRectangle(b, e.Bounds)
+            End Using
         End If
         ' The cell is painted with a fixed image, and Handled stops the normal check editor from
         ' being drawn over it.
@@ -456,6 +461,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         tbr_PipeThicknessDefault.Value = 3
         clr_PipeColorDefault.EditValue = Color.Gray
         tbr_JctSizeDefault.Value = 4
+        SettingsSave(False)
     End Sub
 
     Private Sub tb_DefaultsJctLayer_Click(sender As Object, e As EventArgs) Handles tb_DefaultsJctLayer.Click
