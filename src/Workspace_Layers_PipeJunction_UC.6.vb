@@ -233,6 +233,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
     ''' unchanged, so persistence relies on the SettingsSave call that follows.
     ''' </summary>
     Private Sub CHK_VariedPipeThickness_CheckedChanged(sender As Object, e As EventArgs) Handles CHK_VariedPipeThickness.CheckedChanged
+        If CurrentLayerRow Is Nothing Then Exit Sub
 
         If CHK_VariedPipeThickness.Checked Then
             tbr_PipeThicknessHeader.Enabled = False
