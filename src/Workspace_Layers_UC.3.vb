@@ -232,8 +232,8 @@ Partial Public Class Workspace_Layers_UC
             ' Otherwise the node joins the hovered node's parent and is then placed at the hovered
             ' node's index.
             TreeList_Layer.MoveNode(dragNode, hoveredNode.ParentNode)
-            Dim folderID As Integer = CInt(hoveredNode.GetValue(cl_LayerID))
-            Dim newFolder = GetFolderByID(folderID)
+            Dim newFolder = GetFolderByLayerID(hoveredNode.GetValue(cl_LayerID))
+            Dim folderID As Integer = newFolder.FolderID
             Dim dragFolder = GetFolderByLayerID(dragNode.GetValue(cl_LayerID))
             If dragFolder.FolderID <> -1 Then
                 MoveLayerToFolder(dragNode.GetValue(cl_LayerID), dragFolder.FolderID, newFolder.FolderID)
