@@ -352,7 +352,7 @@ Partial Public Class Workspace_Layers_UC
             End If
             TAddNode.ImageIndex = -1
             TAddNode.SelectImageIndex = -1
-            TAddNode.StateImageIndex = If(Category = LayerCategoryEnum.Standard, -1, Workspace_Layers_Module.GetFolderByID(TAddNode.GetValue(cl_LayerID)).FolderIconIndex)
+            TAddNode.StateImageIndex = If(Category = LayerCategoryEnum.Standard, -1, Workspace_Layers_Module.GetFolderByID(ID).FolderIconIndex)
         Else
             TAddNode = TreeList_Layer.Nodes.Item(0).Nodes.Add
             TAddNode.ImageIndex = -1
