@@ -172,7 +172,7 @@ Partial Public Class Workspace_Layers_UC
                             item.SetValue(cl_LayerEditable, newLayerRow.LayerEditable)
 
                             tempLayerRow.LayerEditable = newLayerRow.LayerEditable
-                            newLayerRow.AcceptChanges()     'store this new value as the last value commited
+                            tempLayerRow.AcceptChanges()     'store this new value as the last value commited
                         Next
                     End If
 
