@@ -344,6 +344,7 @@ Partial Public Class Workspace_Layers_UC
                     ' be given the same number.
                     tmpFileNum = FreeFile()
                     FileOpen(tmpFileNum, FORMMDI.CMDialogOpen.FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                    Try
 
                     ' These extensions are read as layer sections. The other valid extensions go
                     ' through the Visual Report Control header path below.
@@ -392,7 +393,9 @@ Partial Public Class Workspace_Layers_UC
 
                     End If
 
-                    FileClose(tmpFileNum)
+                    Finally
+                        FileClose(tmpFileNum)
+                    End Try
                 End If
 
                 ' The tree is reloaded and re-sorted whenever the dialog returned OK, even when
