@@ -71,7 +71,7 @@ Partial Public Class Workspace_Layers_UC
         IsAnyStandardLayerEditable = False
 
         For Each Node In Nodes
-            If Node.Level > 0 And Node.GetValue(clLayerName) <> 1 Then
+            If Node.Level > 0 And CStr(Node.GetValue(clLayerName)) <> "1" Then
                 Dim LayerRow As Workspace_Layers_DS.LayerRow = Node.Tag
                 If LayerRow Is Nothing Then Continue For
                 If LayerRow.LayerCategory = 0 Then
