@@ -159,6 +159,7 @@ Partial Public Class Workspace_Layers_UC
         Dim ImportData As New WorkspaceLayers_Import_Form()
         ' Modal, owned by the MDI form, so the panel waits until the import assistant closes.
         ImportData.ShowDialog(FORMMDI)
+        ImportData.Dispose()
     End Sub
 
     ''' <summary>
@@ -180,7 +181,8 @@ Partial Public Class Workspace_Layers_UC
         Dim inLayerNodes As List(Of TreeListNode) = TreeList_Layer.GetNodeList()
 
         ' True when at least one standard layer is visible, which makes this call hide every
-        ' standard and All Objects layer. Otherwise it shows them all, so each call toggles.
+        ' standard layer, and the All Objects layer unless KeepAllObjsShown is set. Otherwise it
+        ' shows them all, so each call toggles.
         Dim AllLayersHidden As Boolean = IsAnyStandardLayerVisible()
 
         'Set changed property flag so that it doesn't trigger anything in change layer visibility.
@@ -189,7 +191,7 @@ Partial Public Class Workspace_Layers_UC
         For Each inNode As TreeListNode In inLayerNodes
             If inNode.Level > 0 Then
                 Dim inRow As Workspace_Layers_DS.LayerRow = inNode.Tag
-                If inRow.LayerCategory = Workspace_Layers_Module.LayerCategoryEnum.Standard Or inRow.LayerCategory = Workspace_Layers_Module.LayerCategoryEnum.AllObjects Then
+                If inRow.LayerCategory = Workspace_Layers_Module.LayerCategoryEnum.Standard Or (inRow.LayerCategory = Workspace_Layers_Module.LayerCategoryEnum.AllObjects AndAlso Not KeepAllObjsShown) Then
                     inRow.LayerVisible = Not AllLayersHidden
                     ' Hiding also makes the layers non-editable; showing leaves their editable
                     ' flag as it was.
