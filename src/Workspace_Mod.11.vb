@@ -198,6 +198,8 @@ Partial Module Workspace_Mod
         If Dialog_Mod.BrowseToFile("Merge Model", MergeFileName, FileName) = DialogResult.OK Then
 
             Cursor.Current = Cursors.WaitCursor
+            JctOffset = MaxJctIndex
+            PipeOffset = MaxPipeIndex
 
             Dim MergeIsBadDemoFile As Boolean
             Dim MergeIsDemoFile As Integer
@@ -350,7 +352,8 @@ Partial Module Workspace_Mod
                 msg = msg & " the maximum number of pipes on the Workspace (Max = " & ToSTR(GlobalDeclarations.MaxAllowedPipes) & ")."
                 Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
-                Exit Sub
+                NumPipeMerge = 0
+                GoTo CancelMerge
             End If
 
             'Redim 1 more element than needed (to keep with convention)
@@ -600,7 +603,7 @@ MergeError:
             Cursor.Current = Cursors.Default
             msg = "An unknown error occurred during the merge process. Merge not performed."
             Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
-            Resume CancelMerge
+            GoTo CancelMerge
 
         End If
 
