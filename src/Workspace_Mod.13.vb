@@ -164,6 +164,7 @@ Partial Module Workspace_Mod
 				' When undoing addition of a workspace, workspace can never exceed memory.
 				UndoRedoManager.RemoveTopUndoActionSet(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
 			End If
+			SuppressClearOutput = False
 			Exit Sub
 		End If
 ContinueWithoutUndo:
