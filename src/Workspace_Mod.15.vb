@@ -62,6 +62,8 @@ Partial Module Workspace_Mod
         ' nothing to undo.
         If UserCanceled = -1 Then
             FORMWorkspace.UndoFlag = editEnum.EditNone
+            SuppressClearOutput = False
+            Cursor.Current = Cursors.Default
             Exit Sub
         End If
 
@@ -380,13 +382,15 @@ Partial Module Workspace_Mod
                         'Map the takeoff junction numbers to the junction
                         'numbers defined in the new model by the clipstring
 
-                        If .JPump.UpstreamJctForTakeoffCalcs > 0 Then
+                        If .JPump.UpstreamJctForTakeoffCalcs > 0 AndAlso
+                            NewScenarioJctNumberMap.ContainsKey(.JPump.UpstreamJctForTakeoffCalcs) Then
                             'Found upstream JctA, so find the corresponding
                             'Jct number in the new (clipstring) Jct Numbers
                             .JPump.UpstreamJctForTakeoffCalcs =
                                 NewScenarioJctNumberMap(.JPump.UpstreamJctForTakeoffCalcs)
                         End If
-                        If .JPump.DownstreamJctForTakeoffCalcs > 0 Then
+                        If .JPump.DownstreamJctForTakeoffCalcs > 0 AndAlso
+                            NewScenarioJctNumberMap.ContainsKey(.JPump.DownstreamJctForTakeoffCalcs) Then
                             'Found downstream JctB, so find the corresponding
                             'JctB number in the new (clipstring) Jct Numbers
                             .JPump.DownstreamJctForTakeoffCalcs =
@@ -462,6 +466,8 @@ Partial Module Workspace_Mod
             FORMWorkspace.UndoFlag = editEnum.EditNone
             ' On cancel the clipboard is emptied, so the cut data cannot be pasted again.
             My.Computer.Clipboard.Clear()
+            SuppressClearOutput = False
+            Cursor.Current = Cursors.Default
             Exit Sub
         End If
 
