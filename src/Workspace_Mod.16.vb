@@ -553,6 +553,7 @@ Partial Module Workspace_Mod
                     FORMWorkspace.WorkspacePipeIndex = 0
                     FORMWorkspace.WorkspaceJctIndex = 0
                 End If
+                FORMPipeSpecs1.Dispose()
 
             End If
 
