@@ -438,7 +438,7 @@ Partial Module Workspace_Mod
         FORMWorkspace.DiagramWS.AFTBoundsCompute(False)
 
         CurBounds = FORMWorkspace.DiagramWS.AFTBoundsAll()
-        BoundsTL = New PointF(CurBounds.Top + CurBounds.Height - (CurBounds.Top + CurBounds.Height) Mod 64, CurBounds.Left + CurBounds.Width - (CurBounds.Left + CurBounds.Width) Mod 64)
+        BoundsTL = New PointF(CurBounds.Left + CurBounds.Width - (CurBounds.Left + CurBounds.Width) Mod 64, CurBounds.Top + CurBounds.Height - (CurBounds.Top + CurBounds.Height) Mod 64)
         FORMWorkspace.DiagramWS.AFTMoveAll(BoundsTL.X, BoundsTL.Y)
 
         For PipeIdx = 1 To MaxPipeIndex
@@ -491,7 +491,10 @@ Partial Module Workspace_Mod
                     If PipeRef.Xwksp(Vertex1) = PipeRef.Xwksp(Vertex2) And _
                      PipeRef.Ywksp(Vertex1) = PipeRef.Ywksp(Vertex2) Then
                         DuplicatePipeVertices = True
-                        If RemoveVertices Then PipeRef.RemoveVertex(Vertex1)
+                        If RemoveVertices Then
+                            PipeRef.RemoveVertex(Vertex1)
+                            Exit For
+                        End If
                     End If
                 End If
             Next Vertex2
