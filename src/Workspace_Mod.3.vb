@@ -313,6 +313,8 @@ Partial Module Workspace_Mod
         Dim I As Integer
         Dim DeltaY As Single
         Dim OriginalCursor As Cursor
+        Dim P1 As PointF
+        Dim V As Integer
         OriginalCursor = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
         MoveWorkspace = False
@@ -326,11 +328,20 @@ Partial Module Workspace_Mod
         End If
         For I = 1 To NPipes
             PipeIndex = PipeArray(I)
+            For V = 1 To GlobalDeclarations.PipeObj(PipeIndex).NumVerticies
+                P1.X = GlobalDeclarations.PipeObj(PipeIndex).Xwksp(V) + MoveHorizontalAmount
+                P1.Y = GlobalDeclarations.PipeObj(PipeIndex).Ywksp(V) + MoveVerticalAmount
+                DirectCast(GlobalDeclarations.PipeObj(PipeIndex).GoPipe.RealLink, GoStroke).SetPoint((V - 1), P1)
+            Next V
             GlobalDeclarations.PipeObj(PipeIndex).UpdateLabel(True)
         Next I
         For I = 1 To NJcts
             JctIndex = JctArray(I)
             DeltaY = 32
+            P1 = CType(GlobalDeclarations.JctObj(JctIndex).GoJunction.Image, GoObject).Center
+            P1.X = P1.X + MoveHorizontalAmount
+            P1.Y = P1.Y + MoveVerticalAmount
+            GlobalDeclarations.JctObj(JctIndex).GoJunction.MoveJunction(P1, GlobalDeclarations.FORMWorkspace.DiagramWS)
             GlobalDeclarations.JctObj(JctIndex).UpdateJctLabel(True)
         Next I
         For I = 1 To NAnnot
