@@ -79,6 +79,7 @@ Partial Module Workspace_Mod
             'Set printer defaults
             If String.IsNullOrEmpty(PrintFontName) Then
                 If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Resetting PrintFontName", 0, "", 8, 0, False)
+                PrintFontName = SystemFonts.DefaultFont.Name
                 If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Done Resetting PrintFontName", 0, "", 8, 0, False)
             End If
             ' A zero size counts as unset and is given the default of 8.
