@@ -89,11 +89,11 @@ Partial Module Workspace_Mod
                     ' division throws, and the catch leaves the shift unsnapped.
                     DeltaX = (CLng(DeltaX) \ CLng(Diagram.GridCellSize.Width) + 1) * Diagram.GridCellSize.Width
                 End If
-                ' The vertical shift is also snapped using the cell width.
-                If (DeltaY Mod Diagram.GridCellSize.Width) = 0 Then
+                ' The vertical shift is snapped using the cell height.
+                If (DeltaY Mod Diagram.GridCellSize.Height) = 0 Then
                     'OK
                 Else
-                    DeltaY = (CLng(DeltaY) \ CLng(Diagram.GridCellSize.Width) + 1) * Diagram.GridCellSize.Width
+                    DeltaY = (CLng(DeltaY) \ CLng(Diagram.GridCellSize.Height) + 1) * Diagram.GridCellSize.Height
                 End If
             Catch ex As Exception
 
