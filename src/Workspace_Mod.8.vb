@@ -352,6 +352,7 @@ Partial Module Workspace_Mod
             If GeneralDebugFlag = gendebugEnum.gendebugSpecWinClose Then
                 WriteDebugLineToFile("  Setting JctForm = nothing")
             End If
+            JctForm.Dispose()
             JctForm = Nothing
 
             If GeneralDebugFlag = gendebugEnum.gendebugSpecWinClose Then
