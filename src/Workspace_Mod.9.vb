@@ -224,6 +224,7 @@ Partial Module Workspace_Mod
 
         'Getting the workspace height
         WorkHeight = FORMWorkspace.Height
+        WorkWidth = FORMWorkspace.Width
 
         'Apply the zoom ratio as long as we don't exceed the extent, then return.
         'This function returns integer percent of scale to be applied using the Scale function.
