@@ -560,6 +560,9 @@ Partial Module Workspace_Mod
             FORMWorkspace.LBL_ColoredPipes.Links(0).Visible = True
         Else
             WorkspacePipeLinkColorMode = ModeFlag
+            For ip = 1 To MaxPipeIndex
+                PipeObj(ip).WkspLinkPipeColor = Color.Empty
+            Next ip
 
             ' Any other ModeFlag is taken directly as a group index.
             With ComponentData.WkspGroups(ModeFlag)
