@@ -20,7 +20,9 @@ Friend Class eLLog
   End Sub
 
   Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
-    My.Computer.Clipboard.SetText(mData)
+    If Not String.IsNullOrEmpty(mData) Then
+      My.Computer.Clipboard.SetText(mData)
+    End If
     ShowMessage("All text has been copied to the clipboard.", MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
   End Sub
 
