@@ -153,6 +153,8 @@ Partial Friend Class eLManager
             frmRemote.Text = "Remote Activation/Deactivation"
             frmRemote.StartPosition = FormStartPosition.CenterScreen
             frmRemote.ShowDialog()
+            frmRemote.Controls.Remove(pnlRemoteAct)
+            frmRemote.Dispose()
         Else
             Dim message As String
             message = "A Valid License Code is required for remote Activation or De-Activation."
@@ -231,6 +233,8 @@ Partial Friend Class eLManager
         txtProxyPort.Text = elProxyPort
         txtProxyUserName.Text = elProxyUsername
         frmProxy.ShowDialog()
+        frmProxy.Controls.Remove(pnlProxy)
+        frmProxy.Dispose()
     End Sub
 
     Private Sub btnProxyOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProxyOK.Click
