@@ -284,7 +284,7 @@ AllInfoFound:
 				Else
 					If QuickGrid.MouseDownCol > 0 Then ParameterTextReturned = "Values"
 				End If
-			Case objtypesEnum.objtypePipeTransient
+			Case objtypesEnum.objtypePipeTransient, objtypesEnum.objtypePipeTransientMaxMin
 				GridInfo = OutputData.DisplayOrderPipeTrans
 				Params = PipeTransOutputParams
 			Case objtypesEnum.objtypeSlurryTransient
