@@ -788,7 +788,7 @@ Friend Class TeeWye
     ''' <summary>
     ''' Reads fields in the order BuildJctTypeData writes them. First come type, angle, rotation and
     ''' loss type. Full data then adds the optimize flag, cost description, transient K option and K
-    ''' limit. Arrangement mode and flipped come last.
+    ''' limit, and last the arrangement mode and flipped.
     ''' </summary>
     Public Sub ParseJctTypeData(ByRef DataString As String, ByRef IPos As Integer, ByRef SepType As Integer, ByRef CustomJctDataOnly As Boolean, ByRef DataStringVersion As Integer, ByRef ErrFlag As Integer, Optional ByRef OrigFileAppNum As GlobalDeclarations.appNumbers = GlobalDeclarations.appNumbers.appNumberCurrent, Optional ByRef ConvertFromVer As Single = 0)
         Dim Tvar As Integer
@@ -813,17 +813,18 @@ Friend Class TeeWye
             GetSingleData(DataString, IPos, SepType, MaxKValue, ErrFlag)
         End If
 
-        ' This field is read even when CustomJctDataOnly is set, although BuildJctTypeData writes
-        ' it only for full data.
-        GetIntegerData(DataString, IPos, SepType, DiagramArrangementMode, ErrFlag)
-        ' A nonzero ErrFlag here sets UserArrange and is then cleared. The flipped flag is still
-        ' read, and the caller sees no error.
-        If ErrFlag <> 0 Then
-            DiagramArrangementMode = arrangementMode.UserArrange
-            ErrFlag = 0
-        End If
+        ' These fields are read only for full data, matching BuildJctTypeData.
+        If Not CustomJctDataOnly Then
+            GetIntegerData(DataString, IPos, SepType, DiagramArrangementMode, ErrFlag)
+            ' A nonzero ErrFlag here sets UserArrange and is then cleared. The flipped flag is still
+            ' read, and the caller sees no error.
+            If ErrFlag <> 0 Then
+                DiagramArrangementMode = arrangementMode.UserArrange
+                ErrFlag = 0
+            End If
 
-        GetBooleanData(DataString, IPos, SepType, DiagramFlipped, ErrFlag)
+            GetBooleanData(DataString, IPos, SepType, DiagramFlipped, ErrFlag)
+        End If
 
     End Sub
 
@@ -1596,7 +1597,7 @@ Friend Class TeeWye
         'This gets the average flow values stored in the arrays.
         Dim i As Integer
         Dim Pipe As Integer
-        Dim ReturnFlow As Single
+        Dim ReturnFlow As Double
 
         Select Case TransKFactorCalcType
             Case TransTeeOptEnum.transteeFlowAvg
