@@ -517,7 +517,7 @@ Friend Class ThreeWayValve
     ''' Same lookup pattern as GetOpenPctFromCV, except YColumn1 is the search column and
     ''' YColumn2 the returned column. Rows are filtered on those two columns, not on percent.
     ''' </summary>
-    Public Function GetAreaFromCV(ByRef LocalCV As Single, Optional ByRef YColumn1 As Integer = 2, Optional ByRef YColumn2 As Integer = 4) As Single
+    Public Function GetAreaFromCV(ByRef LocalCV As Single, Optional ByRef YColumn1 As Integer = 1, Optional ByRef YColumn2 As Integer = 2) As Single
         If EXE_Mode Then On Error Resume Next
         Dim LocalArrayCV() As Single, NumPoints As Integer, LoopIndex As Integer
         Dim LocalArrayAreas() As Single, Low1 As Integer, High1 As Integer
