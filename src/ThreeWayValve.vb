@@ -1187,6 +1187,10 @@ Friend Class ThreeWayValve
                             ClipSB.Append(vbTab & "None")
                         Case 1
                             ClipSB.Append(vbTab & "Ignore Transient")
+                        Case 2
+                            ClipSB.Append(vbTab & "Infinite Pipe")
+                        Case -1
+                            ClipSB.Append(vbTab & "N/A")
                     End Select
                 End If
             Case 114
