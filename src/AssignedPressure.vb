@@ -1775,6 +1775,10 @@ Friend Class AssignedPressure
                             ClipSB.Append(vbTab & "None")
                         Case 1
                             ClipSB.Append(vbTab & "Ignore Transient")
+                        Case 2
+                            ClipSB.Append(vbTab & "Infinite Pipe")
+                        Case -1
+                            ClipSB.Append(vbTab & "N/A")
                     End Select
                 End If
 
