@@ -124,6 +124,16 @@ Public Class JunctionWindowTests
         Assert.That(Internal, [Is].True, "the window opened on an internal valve")
     End Sub
 
+    ' A tee given a new number takes OK and keeps the number (the number change left the window's
+    ' close False, so OK did not close it).
+    <Test>
+    Public Sub RenumberedTeeTakesOK()
+        ModelWithJunction(JunctionTypeEnum.TEE_AND_WYE, "90")
+        Dim Log As DialogLog = Nothing
+        Assert.That(EnterJunctionWindow(Of TeeWye_Form)(Sub(F) TypeInto(F.cTXT_JctNumber, "5"), Log), [Is].True, "OK closed the window")
+        Assert.That(JctTagRegister.GetObjIndexFromTag(5), [Is].GreaterThan(0))
+    End Sub
+
     ' Issue 48 (4): a new control valve is named for its type.
     <Test>
     Public Sub NewControlValveIsNamedControlValve()
