@@ -367,8 +367,12 @@ Partial Class TransientOutputFile
         record = GetRecord(ObjectType, ObjectIndexInFile, ParamType, TimeStep, ObjectFluidID)
 
         If ASCIIFile Then
-            ' In text mode, the position from GetRecord is passed to Seek before one line is read.
-            Seek(OutFileNum, record)
+            ' In text mode each record is one line, so the lines before the record from GetRecord
+            ' are passed over from the start before its line is read.
+            Seek(OutFileNum, 1)
+            For LineCnt As Long = 1 To record - 1
+                LineInput(OutFileNum)
+            Next
             Dim OneLine As String = LineInput(OutFileNum)
             ' A blank line reads as 0.
             If String.IsNullOrWhiteSpace(OneLine) Then
