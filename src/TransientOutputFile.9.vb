@@ -682,7 +682,10 @@ Partial Friend Class TransientOutputFile
                 If Not ASCIIFile Then
                     FileGet(OutFileNum, SingleVar, Rec)
                 Else
-                    Call Seek(OutFileNum, Rec) 'Input the entire record at once and parse it 
+                    Call Seek(OutFileNum, 1) 'Pass over the lines before the record, then input it and parse it
+                    For LineCnt As Long = 1 To Rec - 1
+                        LineInput(OutFileNum)
+                    Next
                     Dim RecLine = LineInput(OutFileNum)
                     ' A blank ASCII line reads as 0.
                     If Not String.IsNullOrWhiteSpace(RecLine) Then
