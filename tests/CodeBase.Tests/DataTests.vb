@@ -203,4 +203,13 @@ Public Class DataTests
         Assert.That(Costs.TableIsUsed("OtherTable"), [Is].False)
     End Sub
 
+    ' Issue 76 (transient events): an event value of -12 is described as -12, in the junction's
+    ' event text and in the simple event's; only a lone -1, an unset marker, is taken out.
+    <Test>
+    Public Sub NegativeEventValueKeepsItsDigits()
+        Dim Data As New TransientEvent(eventEnum.eventTime, operatorEnum.operatorLessThan, -12, "seconds")
+        Assert.That(GenerateTransientEventString(Data), Does.Contain("Less Than -12 seconds"))
+        Assert.That(New TransientEventSimple("S001", Data, "Early").GenerateString(), Does.Contain("Less Than -12 seconds"))
+    End Sub
+
 End Class
