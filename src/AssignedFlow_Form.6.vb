@@ -376,12 +376,15 @@ Partial Friend Class AssignedFlow_Form
 			' value of 2. It is dropped once another operator is chosen, so the list is one
 			' shorter from then on.
 			If CMB_EventOperator_FirstEvent.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator_FirstEvent.RENVEVIAList(2).Value = 2 Then
+				Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
 				CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList(2))
 				' Removing entry 2 shifts later entries down by one, so a selection at 3 becomes 2
 				' to stay on the same operator. The event raised by that change then sees index 2
 				' and removes nothing.
-				If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then
-					CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+				If selIndex > 2 Then
+					CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1
+				Else
+					CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
 				End If
 			End If
 		End If
@@ -394,9 +397,12 @@ Partial Friend Class AssignedFlow_Form
 		If CMB_EventOperator_SecondEvent.SelectedIndex = 2 Then
 		Else
 			If CMB_EventOperator_SecondEvent.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator_SecondEvent.RENVEVIAList(2).Value = 2 Then
+				Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
 				CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList(2))
-				If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then
-					CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+				If selIndex > 2 Then
+					CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1
+				Else
+					CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
 				End If
 			End If
 		End If
