@@ -179,11 +179,14 @@ jump:
             ' The entry at position 2 is removed only while it is still the operator-2 entry,
             ' matched by both name and value. Later calls then leave the shortened list alone.
             If CMB_EventOperator_FirstEvent.RENVEVIAList.Item(2).Name = GetOperatorText(2) And CMB_EventOperator_FirstEvent.RENVEVIAList.Item(2).Value = 2 Then
+                Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
                 CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList.Item(2))
                 ' Removing position 2 shifts the later entries down one place, so the selection
                 ' moves with them and keeps the same operator selected.
-                If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
@@ -201,9 +204,12 @@ jump:
         'remove the equal to sign, but keep it if its equals to.
         If CMB_EventOperator_SecondEvent.SelectedIndex <> 2 Then    'Not Equal To
             If CMB_EventOperator_SecondEvent.RENVEVIAList.Item(2).Name = GetOperatorText(2) And CMB_EventOperator_SecondEvent.RENVEVIAList.Item(2).Value = 2 Then
+                Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
                 CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList.Item(2))
-                If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
