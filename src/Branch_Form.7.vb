@@ -367,11 +367,16 @@ Partial Friend Class Branch_Form
         ' then selected, so nothing more is removed.
         If CMB_EventOperator_FirstEvent.SelectedIndex <> 2 Then
             If CMB_EventOperator_FirstEvent.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator_FirstEvent.RENVEVIAList(2).Value = 2 Then
+                Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
                 CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList(2))
                 'In this case the first and second item is removed but not the x item which now ...
                 'gets the 2 index, so if the currently selected index is greator than 2, ...
                 'it needs to be decremented to select the corret item, since we've modifed it by removing the x item.
-                If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
+                End If
 
 
             End If
@@ -387,8 +392,13 @@ Partial Friend Class Branch_Form
 
         If Me.CMB_EventOperator_SecondEvent.SelectedIndex <> 2 Then
             If Me.CMB_EventOperator_SecondEvent.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator_SecondEvent.RENVEVIAList(2).Value = 2 Then
+                Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
                 Me.CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList(2))
-                If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
+                End If
 
 
             End If
