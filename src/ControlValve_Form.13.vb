@@ -215,11 +215,14 @@ Partial Class ControlValve_Form
         ' value-2 operator. After removal the check fails, so it is removed at most once.
         If Not (CMB_EventOperator_FirstEvent.SelectedIndex = 2) Then
             If CMB_EventOperator_FirstEvent.RENVEVIAList(2).Name = Junction_Mod.GetOperatorText(2) And CMB_EventOperator_FirstEvent.RENVEVIAList(2).Value = 2 Then
+                Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
                 CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList(2))
                 ' Removing index 2 shifts later entries down by one. The selection is stepped back
                 ' so it stays on the same operator. Example: selected 4 becomes 3.
-                If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
@@ -231,9 +234,12 @@ Partial Class ControlValve_Form
         ' Same rule as the first event combo: entry 2 is removed once another operator is picked.
         If Not (CMB_EventOperator_SecondEvent.SelectedIndex = 2) Then
             If CMB_EventOperator_SecondEvent.RENVEVIAList(2).Name = Junction_Mod.GetOperatorText(2) And CMB_EventOperator_SecondEvent.RENVEVIAList(2).Value = 2 Then
+                Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
                 CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList(2))
-                If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
