@@ -105,11 +105,14 @@ Partial Class HeatExchanger_Form
         If Not (CMB_EventOperator_FirstEvent.SelectedIndex = 2) Then
             If (CMB_EventOperator_FirstEvent.RENVEVIAList(2).Name = GetOperatorText(2)) _
             And (CMB_EventOperator_FirstEvent.RENVEVIAList(2).Value = 2) Then
+                Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
                 CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList(2))
                 ' Removing index 2 shifts later items down by one, so a selection past it is moved
                 ' back to stay on the same operator, e.g. index 4 becomes 3.
-                If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
@@ -122,9 +125,12 @@ Partial Class HeatExchanger_Form
         If Not (CMB_EventOperator_SecondEvent.SelectedIndex = 2) Then
             If (CMB_EventOperator_SecondEvent.RENVEVIAList(2).Name = GetOperatorText(2)) _
             And (CMB_EventOperator_SecondEvent.RENVEVIAList(2).Value = 2) Then
+                Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
                 CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList(2))
-                If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
