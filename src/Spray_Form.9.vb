@@ -51,11 +51,14 @@ Partial Friend Class Spray_Form
             ' Matching both Name and Value means only the original entry 2 is removed. After
             ' removal a different item sits at index 2, so later changes leave it alone.
             If CMB_EventOperator_FirstEvent.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator_FirstEvent.RENVEVIAList(2).Value = 2 Then
+                Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
                 CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList(2))
                 ' Removing index 2 shifts every later item down one, so a selection above 2 is
                 ' decremented to keep the same item selected.
-                If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
@@ -67,9 +70,12 @@ Partial Friend Class Spray_Form
         ' both event fields.
         If CMB_EventOperator_SecondEvent.SelectedIndex <> 2 Then
             If CMB_EventOperator_SecondEvent.RENVEVIAList(2).Name = GetOperatorText(2) And CMB_EventOperator_SecondEvent.RENVEVIAList(2).Value = 2 Then
+                Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
                 CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList(2))
-                If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
