@@ -261,12 +261,15 @@ Partial Friend Class Pump_Form
             ' name and value. After one removal another operator sits there, so the removal
             ' happens at most once per combo.
             If CMB_EventOperator_FirstEvent.RENVEVIAList.Item(EventOperators_Enum.Equal).Name = GetOperatorText(EventOperators_Enum.Equal) And CMB_EventOperator_FirstEvent.RENVEVIAList.Item(EventOperators_Enum.Equal).Value = EventOperators_Enum.Equal Then
+                Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
                 CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList.Item(EventOperators_Enum.Equal))
                 ' Removing the entry shifts every later item down by one. Stepping the index back
                 ' keeps the same operator selected, e.g. an operator at Equal + 2 moves to Equal +
                 ' 1.
-                If CMB_EventOperator_FirstEvent.SelectedIndex > EventOperators_Enum.Equal Then
-                    CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+                If selIndex > EventOperators_Enum.Equal Then
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
@@ -279,9 +282,12 @@ Partial Friend Class Pump_Form
         'Remove the equal to option if it is not selected.
         If CMB_EventOperator_SecondEvent.SelectedIndex <> EventOperators_Enum.Equal Then
             If CMB_EventOperator_SecondEvent.RENVEVIAList.Item(EventOperators_Enum.Equal).Name = GetOperatorText(EventOperators_Enum.Equal) And CMB_EventOperator_SecondEvent.RENVEVIAList.Item(EventOperators_Enum.Equal).Value = EventOperators_Enum.Equal Then
+                Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
                 CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList.Item(EventOperators_Enum.Equal))
-                If CMB_EventOperator_SecondEvent.SelectedIndex > EventOperators_Enum.Equal Then
-                    CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+                If selIndex > EventOperators_Enum.Equal Then
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
