@@ -883,6 +883,8 @@ Friend Class Venturi
                                 Else
                                     FlowArea = TestPipeDiam
                                 End If
+                            Else
+                                FlowArea = TestPipeDiam
                             End If
                         End If
 
@@ -1494,6 +1496,10 @@ Friend Class Venturi
 
                     Case 1 'Base area = downstream pipe area
                         ClipSB.Append(vbTab & "Downstream Pipe" & vbTab)
+                    Case 4 'Base area = reduced upstream pipe area
+                        ClipSB.Append(vbTab & "Upstream Pipe Reduced" & vbTab)
+                    Case 5 'Base area = reduced downstream pipe area
+                        ClipSB.Append(vbTab & "Downstream Pipe Reduced" & vbTab)
 
 
                 End Select
@@ -1524,6 +1530,9 @@ Friend Class Venturi
                     Next
                     ClipSB.Append(vbTab & OutString)
                 End If
+
+            Case 112 ' "Junction.CostDBDesc"
+                ClipSB.Append(vbTab & JctCostDBDesc)
 
 
         End Select
