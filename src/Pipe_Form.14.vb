@@ -347,7 +347,7 @@ Partial Friend Class Pipe_Form
 						ViscTxt = "Viscosity Model is Herschel-Bulkley (non-newtonian)"
 						ViscTxt = ViscTxt & vbCrLf & "K= " & ToSTR(.ViscosityData(1)) & " " & .ViscosityData.ViscosityConstantUnits(1)
 						ViscTxt = ViscTxt & vbCrLf & "n= " & ToSTR(.ViscosityData(2))
-						ViscTxt = ViscTxt & vbCrLf & "τo= " & ToSTR(.ViscosityData(3)) & " " & .ViscosityData.ViscosityConstantUnits(2)
+						ViscTxt = ViscTxt & vbCrLf & "τo= " & ToSTR(.ViscosityData(3)) & " " & .ViscosityData.ViscosityConstantUnits(3)
 						If .FluidIndex > 0 Then
 							' Scale test lines are added only when the fluid uses scale data and
 							' has a scale material set. A "(User Specified)" material shows the
