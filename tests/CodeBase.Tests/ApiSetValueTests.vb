@@ -131,4 +131,20 @@ Public Class ApiSetValueTests
         RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
     End Sub
 
+    ' Issue 76 (Venturi.vb): a venturi's flow area set through the API before any pipe is connected
+    ' is stored, as the reply says.
+    <Test>
+    Public Sub VenturiFlowAreaIsStoredWithNoPipeConnected()
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Api.AFTAPICreateNewModel()
+        Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VENTURI, 1, 100, 200)
+        Dim Reply = Api.AFTAPISetVenturiValue(1, AFTAPIParameters.APIParamJunctionVenturiInput.FlowArea, "2", "inches2")
+        Assert.That(Reply, Does.Contain("<error>None</error>"))
+        Assert.That(JctObj(1).JVenturi.FlowArea, [Is].EqualTo(2.0F).Within(0.001))
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
 End Class

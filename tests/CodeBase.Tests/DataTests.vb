@@ -212,4 +212,20 @@ Public Class DataTests
         Assert.That(New TransientEventSimple("S001", Data, "Early").GenerateString(), Does.Contain("Less Than -12 seconds"))
     End Sub
 
+    ' Issue 76 (ViscosityModel.vb): a scenario's power-law viscosity record merged over a Newtonian
+    ' parent keeps its model number in front, so it reads back as the same model and constants.
+    <Test>
+    Public Sub ScenarioViscosityRecordKeepsItsModelNumber()
+        Dim Scenario As New ViscosityModel
+        Scenario.chb = 3
+        Scenario.ViscosityConstant(1) = 0.5F
+        Scenario.ViscosityConstant(2) = 0.8F
+        Dim Merged As String = New ViscosityModel().BuildConfigScenarioData(EnumAddS_Action, 1, Scenario.BuildData(), 1, "0",
+            sepTypeEnum.sepTypeComma, datasourceEnum.datasourceParent, "Child")
+        Dim Back As New ViscosityModel
+        Back.ParseData(Merged.Substring(1), 1)
+        Assert.That(Back.chb, [Is].EqualTo(3), Merged)
+        Assert.That(Back.ViscosityConstant(2), [Is].EqualTo(0.8F))
+    End Sub
+
 End Class
