@@ -500,6 +500,7 @@ Partial Friend Class Valve
                     RefDensityType = .RefDensityType
                     RefDensityUserValue = .RefDensityUserValue
                     RefDensityUserUnits = .RefDensityUserUnits
+                    LoadFlag = TempLoadFlag
                     Exit Sub
                 Else
                     mvarExitType = .ExitType
