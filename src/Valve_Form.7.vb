@@ -175,11 +175,11 @@ ExitSub:
                 If FormJctObj.JValve(0).YDataVaries(1) <> .JValve(0).YDataVaries(1) Then
                     GraphicsChange = True
                 End If
+                If FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize And JctObj(CurrentJctIndex).Selected Then
+                    GraphicsChange = True
+                End If
                 .CopyMeFrom(FormJctObj, 2)
             End With
-            If FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize And JctObj(CurrentJctIndex).Selected Then
-                GraphicsChange = True
-            End If
             If FormUsage = specwinUsageEnum.specwinUsageNormal Or FormUsage = specwinUsageEnum.specwinUsageNormalNoJump Then
                 Junction_Mod.DoFinalJctSpecXfer(Me, CurrentJctIndex)
             End If
