@@ -488,6 +488,8 @@ Partial Friend Class Valve
                         ClipSB.Append(vbTab & "User Specified")
                     Case GlobalDeclarations.valveSourceEnum.valveSourceCharacteristic
                         ClipSB.Append(vbTab & "Characteristic")
+                    Case GlobalDeclarations.valveSourceEnum.valveSourceEquivLength
+                        ClipSB.Append(vbTab & "Equivalent Length")
                 End Select
 
             Case 141
