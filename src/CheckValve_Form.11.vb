@@ -383,6 +383,7 @@ Partial Friend Class CheckValve_Form
 
         ' Cancel leaves all three fields unchanged.
         If CVGuide.DialogResult = DialogResult.Cancel Then
+            CVGuide.Dispose()
             Exit Sub
         End If
 
@@ -395,6 +396,7 @@ Partial Friend Class CheckValve_Form
         If CVGuide.FD > 0 Then TXT_FD.Text = ToSTR(CVGuide.FD)
         If CVGuide.FL > 0 Then TXT_FL.Text = ToSTR(CVGuide.FL)
         If CVGuide.XT > 0 Then TXT_xt.Text = ToSTR(CVGuide.XT)
+        CVGuide.Dispose()
 
     End Sub
 
