@@ -288,6 +288,7 @@ Partial Friend Class ReliefValve_Form
 
         ' Cancel leaves the three fields exactly as they were.
         If (ValveXtGuideForm.DialogResult = Windows.Forms.DialogResult.Cancel) Then
+            ValveXtGuideForm.Dispose()
             Exit Sub
         End If
 
@@ -301,6 +302,7 @@ Partial Friend Class ReliefValve_Form
         If ValveXtGuideForm.FD > 0 Then : TXT_FD.Text = ToSTR(ValveXtGuideForm.FD) : End If
         If ValveXtGuideForm.FL > 0 Then : TXT_FL.Text = ToSTR(ValveXtGuideForm.FL) : End If
         If ValveXtGuideForm.XT > 0 Then : TXT_xt.Text = ToSTR(ValveXtGuideForm.XT) : End If
+        ValveXtGuideForm.Dispose()
 
     End Sub
 
