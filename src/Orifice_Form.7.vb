@@ -494,6 +494,7 @@ InputError:
             Dim ErrMsg As String = "Standard losses cannot be modified. To enter a custom loss coefficient select the User Specified type orifice."
             ShowMessage(ErrMsg, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, -1, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
             KeyCode = 0
+            eventArgs.SuppressKeyPress = True
         End If
 
     End Sub
