@@ -230,4 +230,35 @@ Public Class JunctionWindowTests
         Assert.That(After, [Is].EqualTo(Before))
     End Sub
 
+    ' A valve given a second valve's settings alone (CopyMeFrom level 6, as a shared raw data set's
+    ' update gives them) still works out a user base area set after (the copy left it loading).
+    <Test>
+    Public Sub ValveAfterSettingsCopyTakesItsBaseArea()
+        Dim Api = ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 4, 400, 400), [Is].Empty)
+        J2.CopyMeFrom(JctObj(JctTagRegister.GetObjIndexFromTag(4)), 6)
+        J2.JValve.BaseAreaType = MinorLossBaseAreaEnum.mlbUser
+        J2.JValve.BaseAreaUnits = "feet2"
+        J2.JValve.BaseAreaValue = 0.05
+        Assert.That(J2.JValve.BaseAreaSqFt, [Is].EqualTo(0.05).Within(0.0001))
+    End Sub
+
+    ' The loss source row copied from an equivalent-length valve of the user's own K and length
+    ' (type 3) gives both its values (the second took the first).
+    <Test>
+    Public Sub CopiedEquivalentLengthSourceKeepsItsSecondValue()
+        Dim Api = ModelWithJunction(JunctionTypeEnum.VALVE, "90")
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 4, 400, 400), [Is].Empty)
+        Dim Source = JctObj(JctTagRegister.GetObjIndexFromTag(4))
+        Source.JValve.ValveSource = valveSourceEnum.valveSourceEquivLength
+        Source.JValve.EquivLengthLossType = 3
+        Source.JValve.LossValueUser = 0.5
+        Source.JValve.LossValueUser2 = 20
+        Dim Grid As New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic With {.Rows = 1, .Cols = 2}
+        Grid.RowData(0) = 111 ' the loss source row
+        Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, 0, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+        J2.JValve.CopyJctTypeDataFromGrid(Source, Grid)
+        Assert.That(J2.JValve.LossValue2, [Is].EqualTo(20))
+    End Sub
+
 End Class
