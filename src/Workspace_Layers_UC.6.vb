@@ -283,7 +283,7 @@ Partial Public Class Workspace_Layers_UC
             Dim tmpAllStandardIsEditable As Boolean = IsAnyStandardLayerEditable()
 
             For Each tmpNode As TreeListNode In tmpToggleNodeList
-                If tmpNode.Level > 0 And tmpNode.GetValue(clLayerName) <> 1 Then
+                If tmpNode.Level > 0 And CStr(tmpNode.GetValue(clLayerName)) <> "1" Then
                     Dim tmpLayer As Workspace_Layers_DS.LayerRow = tmpNode.Tag
                     ' Only Standard layers are toggled; folders and other categories keep their
                     ' current editability.
