@@ -313,7 +313,7 @@ Partial Public Class Workspace_Layers_UC
 
             If hitInfo.Column Is Me.cl_Options And hitInfo.Node.Level > 0 Then
                 Me.Cursor = Cursors.Hand
-            ElseIf (hitInfo.Node.GetValue(Me.clLayerName) = 1 OrElse Not hitInfo.Node.GetValue(Me.cl_LayerVisible)) And hitInfo.Column Is cl_LayerEditable Then
+            ElseIf (CStr(hitInfo.Node.GetValue(Me.clLayerName)) = "1" OrElse Not hitInfo.Node.GetValue(Me.cl_LayerVisible)) And hitInfo.Column Is cl_LayerEditable Then
                 Me.Cursor = Cursors.Default
             ElseIf (hitInfo.Column Is Me.cl_LayerEditable Or hitInfo.Column Is Me.cl_LayerVisible) And hitInfo.Node.GetValue(hitInfo.Column) IsNot Nothing Then
                 Me.Cursor = Cursors.Hand
