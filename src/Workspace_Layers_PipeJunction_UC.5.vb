@@ -289,15 +289,16 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         clr_JctColorHeader.EditValue = Color.Transparent
         TreeList_Jcts.PostEditor()
         TreeList_Jcts.CloseEditor()
-        ' The colour lookup runs for every node, not only selected ones, so every node's tag must
-        ' resolve to a junction through JctIndexFromTag.
+        ' The colour lookup runs for every node, not only selected ones. A junction from another
+        ' scenario (index 0) takes its type from the tag register.
         If Not LoadFlag Then
             For Each n As TreeListNode In TreeList_Jcts.Nodes
                 Dim T As Integer = n.GetValue(cl_JctTag)
-                Dim c As System.Drawing.Color = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).RevertDefaultColor
+                Dim Ty As Integer = If(CInt(n.GetValue(cl_JctIndex)) > 0, JctObj(JctIndexFromTag(T)).JctType, JctTagRegister(JctTagRegister.GetTagRegIndex(T)).ObjJctType)
+                Dim c As System.Drawing.Color = ToolboxData(Ty).RevertDefaultColor
                 ' A type with no revert colour (Color.Empty) falls back to its built-in default
                 ' colour.
-                If c = Color.Empty Then c = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).RENVEVIADefaultColor
+                If c = Color.Empty Then c = ToolboxData(Ty).RENVEVIADefaultColor
                 If n.IsSelected Then
                     n.SetValue(cl_JctColor, c)   'use default color
                     n.SetValue(cl_JctSize, tbr_JctSizeHeader.Value)
@@ -349,7 +350,8 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         If Not LoadFlag Then
             For Each n As TreeListNode In TreeList_Jcts.Nodes
                 Dim IntJctTag As Integer = n.GetValue(cl_JctTag)
-                Dim c As System.Drawing.Color = ToolboxData(JctObj(JctIndexFromTag(IntJctTag)).JctType).RENVEVIADefaultColor
+                Dim Ty As Integer = If(CInt(n.GetValue(cl_JctIndex)) > 0, JctObj(JctIndexFromTag(IntJctTag)).JctType, JctTagRegister(JctTagRegister.GetTagRegIndex(IntJctTag)).ObjJctType)
+                Dim c As System.Drawing.Color = ToolboxData(Ty).RENVEVIADefaultColor
                 If n.IsSelected Then
                     n.SetValue(cl_JctColor, c)
                     n.SetValue(cl_JctSize, tbr_JctSizeHeader.Value)
@@ -474,7 +476,8 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                 Dim T As Integer = n.GetValue(cl_JctTag)
                 ' Each junction gets its own type's user default colour; the header colour is only
                 ' set to Transparent.
-                Dim c As Color = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).UserDefaultColor
+                Dim Ty As Integer = If(CInt(n.GetValue(cl_JctIndex)) > 0, JctObj(JctIndexFromTag(T)).JctType, JctTagRegister(JctTagRegister.GetTagRegIndex(T)).ObjJctType)
+                Dim c As Color = ToolboxData(Ty).UserDefaultColor
                 If n.IsSelected Then
                     n.SetValue(cl_JctColor, c)
                     n.SetValue(cl_JctSize, tbr_JctSizeHeader.Value)
