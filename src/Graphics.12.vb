@@ -246,7 +246,9 @@ Partial Module Graphics
                 Dim numOfZeros As Integer = 0
                 ' Leading zeros after the decimal symbol are counted so that small numbers keep
                 ' NumDigits significant digits rather than NumDigits decimals.
-                If NumberOut.ToString.IndexOf(DecimalSymbol) >= 0 Then
+                If NumberOut.ToString.IndexOf("E-") >= 0 Then
+                    numOfZeros = CInt(NumberOut.ToString.Substring(NumberOut.ToString.IndexOf("E-") + 2)) - 1
+                ElseIf NumberOut.ToString.IndexOf(DecimalSymbol) >= 0 Then
                     Dim strToCheck = NumberOut.ToString.Substring(NumberOut.ToString.IndexOf(DecimalSymbol) + 1)
                     For i As Integer = 0 To strToCheck.Length - 1
                         If CInt(strToCheck(i).ToString) = 0 Then
