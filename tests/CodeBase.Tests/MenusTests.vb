@@ -78,4 +78,39 @@ Public Class MenusTests
         End Try
     End Sub
 
+    ' Issue 76: a junction with no saved Visual Report choice takes its label checkboxes from the
+    ' workspace (here neither name nor number), not from the junction listed before it.
+    <Test>
+    Public Sub VisualReportJunctionRowIgnoresThePreviousRow()
+        StartBehindLicenceCheck()
+        Application.RaiseIdle(EventArgs.Empty)
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Dim Api As New AFTAPI.AFTAPIService
+        Try
+            Assert.That(Api.AFTAPICreateNewModel(), [Is].Null.Or.Empty)
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 200), [Is].Empty)
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 400, 200), [Is].Empty)
+            Assert.That(Api.AFTAPIAddPipe(1, 1, 2), [Is].Empty)
+            JctObj(1).ShowOnVR = 3 ' number and name
+            JctObj(2).ShowOnVR = -1
+            JctObj(2).ShowNameNum = 0
+            Dim Checks As String = ""
+            Dim Log = RunWithDialogs(Sub() FORMMDI.tb_View_VisualReportControl.PerformClick(),
+                Function(F As Form)
+                    If Not TypeOf F Is VisualReportControl_Form Then Return False
+                    Dim VR = CType(F, VisualReportControl_Form), Grid = VR.GRD_DisplayJunctions
+                    For Row As Integer = 2 To Grid.Rows - 1
+                        If CInt(Grid.RowData(Row)) = 2 Then Checks = Grid.GetCellCheck(Row, 2).ToString() & " " & Grid.GetCellCheck(Row, 3).ToString()
+                    Next
+                    VR.BTN_Cancel.PerformClick()
+                    Return True
+                End Function)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Checks, [Is].EqualTo("Unchecked Unchecked"))
+        Finally
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            FORMMDI.MNU_FileNew()
+        End Try
+    End Sub
+
 End Class
