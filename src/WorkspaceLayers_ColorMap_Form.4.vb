@@ -409,15 +409,18 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
                     If IsNameParam(GroupEnum, n) Then
                         Continue For
                     End If
-                    ' A second parameter with the same display name gets a trailing space added to
-                    ' its key, so both get rows and both names read the same in the grid. A third
-                    ' with that name would hit the spaced key already present, and SortedList.Add
-                    ' throws.
+                    ' A parameter with an already used display name gets trailing spaces added to
+                    ' its key until it is unique, so all get rows and all names read the same in
+                    ' the grid.
                     If dictTempResults.ContainsKey(.OutputCtrlName) Then
-                        dictTempResults.Add(.OutputCtrlName + " ", CInt(GroupEnum).ToString() + "|" + n.ToString())
+                        Dim dupKey As String = .OutputCtrlName + " "
+                        Do While dictTempResults.ContainsKey(dupKey)
+                            dupKey &= " "
+                        Loop
+                        dictTempResults.Add(dupKey, CInt(GroupEnum).ToString() + "|" + n.ToString())
                         listTempDisplayLabels.Add(.OutputCtrlName + "|" + CInt(GroupEnum).ToString() + "|" + n.ToString())
 
-                        dictunit.Add(.OutputCtrlName + " ", .UnitType)
+                        dictunit.Add(dupKey, .UnitType)
                     Else
                         ' Each value is "group|index", for example "3|12", so a checked row can be
                         ' traced back to ParamGroup(n). SortedList orders the rows by display
