@@ -278,8 +278,8 @@ Partial Class WorkspaceLayers_DisplayText_Form
         Next
 
         ' The last row added belongs to this group, so its header row is found from it and starts
-        ' unchecked.
-        GRD_AvailableParameters.Cell(CellPropertySettings.flexcpChecked, GetGroupHeaderRowFromChildRow(GRD_AvailableParameters, GRD_AvailableParameters.Rows - 1), 0) = [CheckEnum].None
+        ' unchecked. With no parameter row listed there is no child row to search from.
+        If sortedAvailableList.Count > 0 Then GRD_AvailableParameters.Cell(CellPropertySettings.flexcpChecked, GetGroupHeaderRowFromChildRow(GRD_AvailableParameters, GRD_AvailableParameters.Rows - 1), 0) = [CheckEnum].None
 
         ' Records which groups were actually loaded into the grid.
         ParamGroupAvailable.Add(GroupEnum)
