@@ -395,6 +395,7 @@ Partial Friend Class MDI_Form
         ' compare with its siblings.
         _frmScenarioCompare.AncestralDataSelect.SetupSelectionFor(ScenarioCompareSelect_UC.ScenarioCompareMode.compareModeSibling, CInt(item.UserData))
         _frmScenarioCompare.ShowDialog()
+        _frmScenarioCompare.Dispose()
     End Sub
 #End Region
 #Region "Launch ClipBook Form and Tests"
