@@ -774,6 +774,7 @@ Partial Friend Class MDI_Form
 		Dim CompareForm As New ScenarioCompare_Form
 		CompareForm.AncestralDataSelect.SetupSelectionFor(Mode)
 		CompareForm.ShowDialog(Me)
+		CompareForm.Dispose()
 	End Sub
 
 End Class
