@@ -1208,6 +1208,7 @@ Friend Class ScenarioMgr_UC
                 Dim SCC_Tool As New ScenarioCompare_Form
                 SCC_Tool.AncestralDataSelect.SetupSelectionFor(ScenarioCompareSelect_UC.ScenarioCompareMode.compareModeCustom, -1)
                 SCC_Tool.ShowDialog()
+                SCC_Tool.Dispose()
 
                 '********************************************************************************
             ElseIf .Item Is mCompareScenarios Then
@@ -1215,6 +1216,7 @@ Friend Class ScenarioMgr_UC
                 ' Tag was set by TreeNode_Clicked to the selected scenario's index.
                 SCC_Form.AncestralDataSelect.SetupSelectionFor(ScenarioCompareSelect_UC.ScenarioCompareMode.compareModeSibling, CInt(mCompareScenarios.Tag))
                 SCC_Form.ShowDialog()
+                SCC_Form.Dispose()
 
             End If
 
