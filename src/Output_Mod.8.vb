@@ -56,6 +56,7 @@ Partial Module Output_Mod
         ' value as it was.
         If FormWasCancelled(UnitsForm) Then
             ChangeOutputControl = False
+            UnitsForm.Dispose()
             Exit Function
         End If
 
@@ -565,6 +566,7 @@ Partial Module Output_Mod
             ' reached.
             ChangeOutputControl = False
         End Try
+        UnitsForm.Dispose()
 
     End Function
 
