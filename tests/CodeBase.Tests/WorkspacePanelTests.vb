@@ -83,6 +83,32 @@ Public Class WorkspacePanelTests
         Assert.That(LayerNames(), [Is].EqualTo({"Layer 1"}))
     End Sub
 
+    ' Issue 76: a design alert layer made through the layer tree, deleted, and a new one made: the
+    ' new layer takes the deleted one's ID but not its alert settings.
+    <Test>
+    Public Sub NewLayerTakesNoSettingsOfADeletedLayer()
+        NewAirModel()
+        Dim Layers As Workspace_Layers_UC = FORMMDI.WorkspaceLayers
+        Dim NewAlertLayer = Function(Name As String)
+                                Dim Log = RunWithDialogs(Sub() Layers.bbNewDesignAlert.PerformClick(),
+                                                         Function(F As Form)
+                                                             If Not TypeOf F Is General_Textbox_Form Then Return False
+                                                             CType(F, General_Textbox_Form).TXT_Name.Text = Name
+                                                             CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                                                             Return True
+                                                         End Function)
+                                Assert.That(Log.Failure, [Is].Null)
+                                Return CType(Layers.TreeList_Layer.FocusedNode.Tag, Workspace_Layers_DS.LayerRow).LayerID
+                            End Function
+        ' Read through a lambda: the layers module must not start before the program does.
+        Dim AlertSpec = Function(ID As Integer) DesignAlertSpecByLayer(ID)
+        Dim DeletedID As Integer = NewAlertLayer("Alerts A")
+        Dim Deleted = AlertSpec(DeletedID)
+        Assert.That(RunWithDialogs(Sub() Layers.bbl_DeleteLayer.PerformClick(), Nothing, DialogResult.Yes).Failure, [Is].Null)
+        Assert.That(NewAlertLayer("Alerts B"), [Is].EqualTo(DeletedID))
+        Assert.That(AlertSpec(DeletedID), [Is].Not.SameAs(Deleted))
+    End Sub
+
     ' Issue 46: with the pressure profile of a one-pipe run showing, File > Save Graph As answered
     ' with graph.png writes the graph: inside its frame, the axes, labels and line are drawn.
     <Test>
