@@ -496,8 +496,8 @@ Partial Class Workspace_Form
             ' LoadPrinterPageSettings.
             Dim itemKind As System.Drawing.Printing.PaperKind = cmb_PrinterPaperSize.Items.Item(e.Index)
             Dim displayString As String = itemKind.ToString & "          (" & papersizes(itemKind) & ")"
-            Select Case e.State
-                Case DrawItemState.Selected, DrawItemState.HotLight
+            Select Case True
+                Case (e.State And DrawItemState.Selected) = DrawItemState.Selected, (e.State And DrawItemState.HotLight) = DrawItemState.HotLight
                     e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
                     e.Graphics.DrawString(displayString, cmb_PrinterPaperSize.Font, Brushes.White, e.Bounds.Location)
                 Case Else
