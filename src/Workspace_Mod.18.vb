@@ -111,7 +111,7 @@ Partial Module Workspace_Mod
                                 ' the matching row and is read again below. When no row matches,
                                 ' RowNum ends past the last row and Flag stays False, so that row
                                 ' is never read.
-                                For RowNum = 1 To NumRows
+                                For RowNum = 1 To NumRows - 1
                                     If (.RowData(RowNum) = Pipe.PipeIndex) Then
                                         Flag = True
                                         Exit For
@@ -320,6 +320,7 @@ Partial Module Workspace_Mod
         Call BuildClipString(RetStr, ObjectCount)
         If ObjectCount = 0 Then      '... Nothing selected
             RetStr = ""
+            ComponentData.WorkspacePref.SnapToGrid = CInt(SnapToGrid)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Exit Sub
         End If
@@ -327,6 +328,36 @@ Partial Module Workspace_Mod
         '... Setup undo logic.
         FORMWorkspace.UndoString = RetStr
         FORMWorkspace.UndoFlag = editEnum.editGO
+
+        CenterMinX_Rot = Single.MaxValue
+        CenterMaxX_Rot = Single.MinValue
+        CenterMinY_Rot = Single.MaxValue
+        CenterMaxY_Rot = Single.MinValue
+        For Index = 1 To SelectedObjs.NumSelectedPipes
+            ArrayPipeIndex = SelectedObjs.GetSelectedPipe(Index)
+            For k = 1 To PipeObj(ArrayPipeIndex).NumVerticies
+                CenterMinX_Rot = Math.Min(CenterMinX_Rot, PipeObj(ArrayPipeIndex).Xwksp(k))
+                CenterMaxX_Rot = Math.Max(CenterMaxX_Rot, PipeObj(ArrayPipeIndex).Xwksp(k))
+                CenterMinY_Rot = Math.Min(CenterMinY_Rot, PipeObj(ArrayPipeIndex).Ywksp(k))
+                CenterMaxY_Rot = Math.Max(CenterMaxY_Rot, PipeObj(ArrayPipeIndex).Ywksp(k))
+            Next k
+        Next Index
+        For Index = 1 To SelectedObjs.NumSelectedJcts
+            ArrayJunctionIndex = SelectedObjs.GetSelectedJct(Index)
+            CenterMinX_Rot = Math.Min(CenterMinX_Rot, JctObj(ArrayJunctionIndex).CenterX)
+            CenterMaxX_Rot = Math.Max(CenterMaxX_Rot, JctObj(ArrayJunctionIndex).CenterX)
+            CenterMinY_Rot = Math.Min(CenterMinY_Rot, JctObj(ArrayJunctionIndex).CenterY)
+            CenterMaxY_Rot = Math.Max(CenterMaxY_Rot, JctObj(ArrayJunctionIndex).CenterY)
+        Next Index
+        For Index = 1 To SelectedObjs.NumSelectedAnnotations
+            AnnotationArrayIndex = SelectedObjs.GetSelectedAnnotation(Index)
+            With AnnotationMgr(AnnotationArrayIndex)
+                CenterMinX_Rot = Math.Min(CenterMinX_Rot, Math.Min(.X1, .X2))
+                CenterMaxX_Rot = Math.Max(CenterMaxX_Rot, Math.Max(.X1, .X2))
+                CenterMinY_Rot = Math.Min(CenterMinY_Rot, Math.Min(.Y1, .Y2))
+                CenterMaxY_Rot = Math.Max(CenterMaxY_Rot, Math.Max(.Y1, .Y2))
+            End With
+        Next Index
 
         XCenter_Rot = (CenterMinX_Rot + CenterMaxX_Rot) / 2.0!
         YCenter_Rot = (CenterMinY_Rot + CenterMaxY_Rot) / 2.0!
@@ -392,15 +423,21 @@ Partial Module Workspace_Mod
                 XRotated = (-((Direction) * YShift))
                 YRotated = ((Direction) * XShift)
 
-                .X1 = XCenter_Rot + XRotated
-                .X2 = XCenter_Rot + XRotated
-                .Y1 = YCenter_Rot + YRotated
-                .Y2 = YCenter_Rot + YRotated
+                oldX2 = (.X2 - .X1) / 2.0!
+                oldY2 = (.Y2 - .Y1) / 2.0!
+                .X1 = XCenter_Rot + XRotated - oldX2
+                .X2 = XCenter_Rot + XRotated + oldX2
+                .Y1 = YCenter_Rot + YRotated - oldY2
+                .Y2 = YCenter_Rot + YRotated + oldY2
 
-                .LineX1 = XCenter_Rot + XRotated
-                .LineX2 = XCenter_Rot + XRotated
-                .LineY1 = YCenter_Rot + YRotated
-                .LineY2 = YCenter_Rot + YRotated
+                OldX1 = .LineX1
+                oldY1 = .LineY1
+                .LineX1 = XCenter_Rot - ((Direction) * (oldY1 - YCenter_Rot))
+                .LineY1 = YCenter_Rot + ((Direction) * (OldX1 - XCenter_Rot))
+                OldX1 = .LineX2
+                oldY1 = .LineY2
+                .LineX2 = XCenter_Rot - ((Direction) * (oldY1 - YCenter_Rot))
+                .LineY2 = YCenter_Rot + ((Direction) * (OldX1 - XCenter_Rot))
 
                 If .X1 < 0.0! Then
                     XLessThanZero = Math.Abs(.X1)
@@ -662,6 +699,7 @@ Partial Module Workspace_Mod
             Dim FormJoinPipes As JoinPipes_Form
             FormJoinPipes = New JoinPipes_Form(objJoinPipes, False)
             FormJoinPipes.ShowDialog(FORMMDI)
+            FormJoinPipes.Dispose()
         Catch ex As Exception
             Debug.Assert(False)
             SelectedObjs.ClearAllSelections()
