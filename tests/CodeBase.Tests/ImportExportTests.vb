@@ -172,6 +172,24 @@ Public Class ImportExportTests
         Assert.That(Names, Has.None.EqualTo("50"), String.Join(", ", Names))
     End Sub
 
+    ' L1: in a million-litres-per-day network an assigned flow comes in as litres per hour
+    ' (2.4 MLD is 100,000 liter/hr), not as a million times its value in another unit.
+    <Test>
+    Public Sub EpanetImportGivesAnMldFlowItsUnits()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "mld.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  2.4  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  2  1  1000  300  100  0  Open  ;", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  100  100", " 2  0  100", "",
+            "[OPTIONS]", " Units  MLD", " Headloss  H-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Dim Flow As JunctionCommon = Enumerable.Range(1, MaxJctIndex).Select(Function(J) JctObj(J)).Single(Function(J) J.JctType = JunctionTypeEnum.FLOW_KNOWN)
+        Assert.That(Flow.JFlowKnown.FlowUnits, [Is].EqualTo("liter/hr"))
+        Assert.That(Flow.JFlowKnown.Flow, [Is].EqualTo(100000).Within(1))
+    End Sub
+
     ' L2: File > Export EPANET writes an assigned-flow junction as a junction with that flow as its
     ' demand, not as a reservoir whose head is the flow.
     <Test>
