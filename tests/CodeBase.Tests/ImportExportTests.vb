@@ -190,6 +190,25 @@ Public Class ImportExportTests
         Assert.That(Flow.JFlowKnown.Flow, [Is].EqualTo(100000).Within(1))
     End Sub
 
+    ' L1: a pump with a head curve keeps a flow unit for its flow and takes the head unit.
+    <Test>
+    Public Sub EpanetImportGivesAPumpCurveFlowAndHeadUnits()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "pump.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  0  ;", " 3  10  5  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  100  0  Open  ;", "",
+            "[PUMPS]", ";ID  Node1  Node2  Parameters", " 9  2  3  HEAD C1  ;", "",
+            "[CURVES]", ";ID  X-Value  Y-Value", " C1  100  50", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", " 3  200  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Dim Pump As JunctionCommon = Enumerable.Range(1, MaxJctIndex).Select(Function(J) JctObj(J)).Single(Function(J) J.JctType = JunctionTypeEnum.PUMP)
+        Assert.That(Pump.JPump.FlowUnits, [Is].EqualTo("gal/min"))
+        Assert.That(Pump.JPump.PressureUnits, [Is].EqualTo("feet"))
+    End Sub
+
     ' L2: File > Export EPANET writes an assigned-flow junction as a junction with that flow as its
     ' demand, not as a reservoir whose head is the flow.
     <Test>
