@@ -3395,9 +3395,10 @@ End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
 Public Enum ObjOptimizeFlagEnum
-    objoptimizeFlag_DoNotInclude
-    objoptimizeFlag_CostReportOnly
-    objoptimizeFlag_IncludeAll
+    ' The values Tank_Form.9.vb:258-264 stores in OptimizeFlag: 0 not included, 2 cost report only, 3 all.
+    objoptimizeFlag_DoNotInclude = 0
+    objoptimizeFlag_CostReportOnly = 2
+    objoptimizeFlag_IncludeAll = 3
 End Enum
 
 ''' <summary>Used in HeatExchanger_Form.10.vb.</summary>
