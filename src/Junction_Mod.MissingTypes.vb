@@ -16,7 +16,8 @@ Partial Module Junction_Mod
     End Enum
     ''' <summary>Used in Tank_Form.12.vb.</summary>
     Public Enum eEventOperator
-        Not_Equal
+        ' Compared with list index 2, the "Equal To" operator (optOperatorTypeEqual; the twin forms compare 2).
+        Not_Equal = 2
     End Enum
     ''' <summary>Used in SolveMod.92.vb.</summary>
     Public Enum PRVLTEnum

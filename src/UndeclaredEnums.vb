@@ -1957,7 +1957,8 @@ End Enum
 
 ''' <summary>Used in Pump_Form.21.vb.</summary>
 Public Enum EventOperators_Enum
-    Equal
+    ' "Equal To" is operator 2 and sits at list index 2 (optOperatorTypeEqual; the twin forms compare 2).
+    Equal = 2
 End Enum
 
 ''' <summary>Used in Pipe_Form.2.vb.</summary>
