@@ -217,11 +217,14 @@ Partial Friend Class Tank_Form
         ' must hold at least three entries or the index 2 lookup fails.
         If CMB_EventOperator_FirstEvent.SelectedIndex <> 2 Then
             If CMB_EventOperator_FirstEvent.RENVEVIAList(2).Name = Junction_Mod.GetOperatorText(Junction_Mod.eEventOperator.Not_Equal) And CMB_EventOperator_FirstEvent.RENVEVIAList(2).Value = Junction_Mod.eEventOperator.Not_Equal Then
+                Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
                 CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList(2))
                 ' Removing index 2 shifts later items down by one. For example, a selection at
                 ' index 4 becomes index 3 so the same operator stays selected.
-                If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
@@ -233,9 +236,12 @@ Partial Friend Class Tank_Form
         ' Same Not_Equal pruning as the first event, applied to the second event's list.
         If CMB_EventOperator_SecondEvent.SelectedIndex <> 2 Then
             If CMB_EventOperator_SecondEvent.RENVEVIAList(2).Name = Junction_Mod.GetOperatorText(Junction_Mod.eEventOperator.Not_Equal) And CMB_EventOperator_SecondEvent.RENVEVIAList(2).Value = Junction_Mod.eEventOperator.Not_Equal Then
+                Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
                 CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList(2))
-                If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then
-                    CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+                If selIndex > 2 Then
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1
+                Else
+                    CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
                 End If
             End If
         End If
