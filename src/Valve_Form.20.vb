@@ -126,10 +126,11 @@ Partial Friend Class Valve_Form
                 ' only if it still has the name and value of operator 2, so a later entry that has
                 ' moved into that slot is never removed. This assumes the list holds at least
                 ' three items.
+                Dim selIndex As Integer = CMB_EventOperator_FirstEvent.SelectedIndex
                 CMB_EventOperator_FirstEvent.RENVEVIAList.Remove(CMB_EventOperator_FirstEvent.RENVEVIAList.Item(2))
                 ' A selection above 2 is lowered by one so it still points at the same entry after
                 ' the removal; for example, 3 becomes 2.
-                If CMB_EventOperator_FirstEvent.SelectedIndex > 2 Then CMB_EventOperator_FirstEvent.SelectedIndex -= 1
+                If selIndex > 2 Then CMB_EventOperator_FirstEvent.SelectedIndex = selIndex - 1 Else CMB_EventOperator_FirstEvent.SelectedIndex = selIndex
             End If
         End If
         EventOperatorUndefinedCheck()
@@ -143,8 +144,9 @@ Partial Friend Class Valve_Form
                CMB_EventOperator_SecondEvent.RENVEVIAList.Item(2).Value = 2 Then
                 ' Same rule as for the first event. The entry at position 2 is removed only while
                 ' it is still operator 2, and only once the user has picked something else.
+                Dim selIndex As Integer = CMB_EventOperator_SecondEvent.SelectedIndex
                 CMB_EventOperator_SecondEvent.RENVEVIAList.Remove(CMB_EventOperator_SecondEvent.RENVEVIAList.Item(2))
-                If CMB_EventOperator_SecondEvent.SelectedIndex > 2 Then CMB_EventOperator_SecondEvent.SelectedIndex -= 1
+                If selIndex > 2 Then CMB_EventOperator_SecondEvent.SelectedIndex = selIndex - 1 Else CMB_EventOperator_SecondEvent.SelectedIndex = selIndex
             End If
         End If
         EventOperatorUndefinedCheck()
