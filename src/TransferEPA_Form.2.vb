@@ -480,24 +480,27 @@ Partial Friend Class TransferEPA_Form
 
                                 Next
                                 ' s(0) is a single word because the line is split on spaces
-                                ' and tabs. Time values are kept as the text in field 1.
-                                Select Case s(0).ToUpper
+                                ' and tabs. Two-word keywords join fields 0 and 1, and their
+                                ' value is kept as the text in field 2, otherwise field 1.
+                                Dim tkey As String = s(0).ToUpper
+                                If s.Length > 2 AndAlso (tkey = "HYDRAULIC" OrElse tkey = "QUALITY" OrElse tkey = "PATTERN" OrElse tkey = "REPORT" OrElse tkey = "START") Then tkey &= " " & s(1).ToUpper
+                                Select Case tkey
                                     Case "DURATION"
                                         epa_file.timeInfo.Duration = s(1)
                                     Case "HYDRAULIC TIMESTEP"
-                                        epa_file.timeInfo.HydroStep = s(1)
+                                        epa_file.timeInfo.HydroStep = s(2)
                                     Case "QUALITY TIMESTEP"
-                                        epa_file.timeInfo.QualStep = s(1)
+                                        epa_file.timeInfo.QualStep = s(2)
                                     Case "PATTERN TIMESTEP"
-                                        epa_file.timeInfo.PattStep = s(1)
+                                        epa_file.timeInfo.PattStep = s(2)
                                     Case "PATTERN START"
-                                        epa_file.timeInfo.PattStart = s(1)
+                                        epa_file.timeInfo.PattStart = s(2)
                                     Case "REPORT TIMESTEP"
-                                        epa_file.timeInfo.ReportStep = s(1)
+                                        epa_file.timeInfo.ReportStep = s(2)
                                     Case "REPORT START"
-                                        epa_file.timeInfo.ReportStart = s(1)
+                                        epa_file.timeInfo.ReportStart = s(2)
                                     Case "START CLOCKTIME"
-                                        epa_file.timeInfo.ClockStart = s(1)
+                                        epa_file.timeInfo.ClockStart = s(2)
                                     Case "STATISTIC"
                                         epa_file.timeInfo.Statistic = s(1)
                                 End Select
@@ -515,7 +518,9 @@ Partial Friend Class TransferEPA_Form
                                     s(i) = s(i).Trim
 
                                 Next
-                                Select Case s(0).ToUpper
+                                Dim okey As String = s(0).ToUpper
+                                If s.Length > 2 AndAlso (okey = "SPECIFIC" OrElse okey = "DEMAND" OrElse okey = "EMITTER") Then okey &= " " & s(1).ToUpper
+                                Select Case okey
                                     Case "UNITS"
                                         epa_file.options.Units = s(1)
                                     Case "HEADLOSS"
@@ -524,7 +529,7 @@ Partial Friend Class TransferEPA_Form
                                         ' CSng, CDbl and CInt parse with the current culture.
                                         ' A non-numeric value raises an error that the Catch
                                         ' reports.
-                                        epa_file.options.SysSpecGrav = CSng(s(1))
+                                        epa_file.options.SysSpecGrav = CSng(s(2))
                                     Case "VISCOSITY"
                                         epa_file.options.SysViscosity = CSng(s(1))
                                     Case "TRIALS"
@@ -542,9 +547,9 @@ Partial Friend Class TransferEPA_Form
                                     Case "PATTERN"
                                         epa_file.options.Pattern = CInt(s(1))
                                     Case "DEMAND MULTIPLIER"
-                                        epa_file.options.DemandMult = CSng(s(1))
+                                        epa_file.options.DemandMult = CSng(s(2))
                                     Case "EMITTER EXPONENT"
-                                        epa_file.options.EmitterExp = CSng(s(1))
+                                        epa_file.options.EmitterExp = CSng(s(2))
                                     Case "QUALITY"
                                         epa_file.options.Quality = s(1)
                                     Case "DIFFUSIVITY"
