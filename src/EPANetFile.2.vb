@@ -802,23 +802,26 @@ Partial Class EPANetFile
 
                                 ' The key is matched without regard to case, and each value is
                                 ' kept as its raw text field. Keys not listed are ignored.
-                                Select Case lineItems(0).ToUpper
+                                ' Two-word keys join fields 0 and 1, and their value is field 2.
+                                Dim tkey As String = lineItems(0).ToUpper
+                                If lineItems.Length > 2 AndAlso (tkey = "HYDRAULIC" OrElse tkey = "QUALITY" OrElse tkey = "PATTERN" OrElse tkey = "REPORT" OrElse tkey = "START") Then tkey &= " " & lineItems(1).ToUpper
+                                Select Case tkey
                                     Case "DURATION"
                                         EPAInfo.timeInfo.Duration = lineItems(1)
                                     Case "HYDRAULIC TIMESTEP"
-                                        EPAInfo.timeInfo.HydroStep = lineItems(1)
+                                        EPAInfo.timeInfo.HydroStep = lineItems(2)
                                     Case "QUALITY TIMESTEP"
-                                        EPAInfo.timeInfo.QualStep = lineItems(1)
+                                        EPAInfo.timeInfo.QualStep = lineItems(2)
                                     Case "PATTERN TIMESTEP"
-                                        EPAInfo.timeInfo.PattStep = lineItems(1)
+                                        EPAInfo.timeInfo.PattStep = lineItems(2)
                                     Case "PATTERN START"
-                                        EPAInfo.timeInfo.PattStart = lineItems(1)
+                                        EPAInfo.timeInfo.PattStart = lineItems(2)
                                     Case "REPORT TIMESTEP"
-                                        EPAInfo.timeInfo.ReportStep = lineItems(1)
+                                        EPAInfo.timeInfo.ReportStep = lineItems(2)
                                     Case "REPORT START"
-                                        EPAInfo.timeInfo.ReportStart = lineItems(1)
+                                        EPAInfo.timeInfo.ReportStart = lineItems(2)
                                     Case "START CLOCKTIME"
-                                        EPAInfo.timeInfo.ClockStart = lineItems(1)
+                                        EPAInfo.timeInfo.ClockStart = lineItems(2)
                                     Case "STATISTIC"
                                         EPAInfo.timeInfo.Statistic = lineItems(1)
                                 End Select
@@ -845,13 +848,15 @@ Partial Class EPANetFile
                                 ' Numeric options go through CSng, CInt or CDbl, which throw on
                                 ' non-numeric text and end the import through the outer Catch.
                                 ' Keys not listed are ignored.
-                                Select Case lineItems(0).ToUpper
+                                Dim okey As String = lineItems(0).ToUpper
+                                If lineItems.Length > 2 AndAlso (okey = "SPECIFIC" OrElse okey = "DEMAND" OrElse okey = "EMITTER") Then okey &= " " & lineItems(1).ToUpper
+                                Select Case okey
                                     Case "UNITS"
                                         EPAInfo.options.Units = lineItems(1)
                                     Case "HEADLOSS"
                                         EPAInfo.options.HeadLossModel = lineItems(1)
                                     Case "SPECIFIC GRAVITY"
-                                        EPAInfo.options.SysSpecGrav = CSng(lineItems(1))
+                                        EPAInfo.options.SysSpecGrav = CSng(lineItems(2))
                                     Case "VISCOSITY"
                                         EPAInfo.options.SysViscosity = CSng(lineItems(1))
                                     Case "TRIALS"
@@ -869,9 +874,9 @@ Partial Class EPANetFile
                                     Case "PATTERN"
                                         EPAInfo.options.Pattern = CInt(lineItems(1))
                                     Case "DEMAND MULTIPLIER"
-                                        EPAInfo.options.DemandMult = CSng(lineItems(1))
+                                        EPAInfo.options.DemandMult = CSng(lineItems(2))
                                     Case "EMITTER EXPONENT"
-                                        EPAInfo.options.EmitterExp = CSng(lineItems(1))
+                                        EPAInfo.options.EmitterExp = CSng(lineItems(2))
                                     Case "QUALITY"
                                         EPAInfo.options.Quality = lineItems(1)
                                     Case "DIFFUSIVITY"
