@@ -139,7 +139,7 @@ Partial Friend Class TransferEPA_Form
                         ' Only absolute roughness carries length units. Other roughness types are
                         ' passed through unchanged.
                         If Pipe.RoughnessType = 0 Then
-                            pipeRoughness = Math.Round(Pipe.Roughness * Convert_To_Feet(Pipe.RoughnessUnits), 4)
+                            pipeRoughness = Math.Round(Pipe.Roughness * Convert_To_Feet(Pipe.RoughnessUnits) * 1000, 4)
                         Else
                             pipeRoughness = Pipe.Roughness
                         End If
@@ -219,7 +219,7 @@ Partial Friend Class TransferEPA_Form
                                 ' the junction's number and links the existing neighbours.
                                 ' Otherwise it gets a new link number between the bookend pair.
                                 If JctObj(PipeObj(Junction.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
-                                    EPA_Info.AddPump(Junction.Number, JctObj(PipeObj(Junction.GetUpstreamPipeIndex(False)).UpstreamJctIndex).Number, JctObj(PipeObj(Junction.GetDownstreamPipeIndex).DownstreamJctIndex).Number, iPumpCurveNumber, "", "", "")
+                                    EPA_Info.AddPump(Junction.Number, JctObj(PipeObj(Junction.GetUpstreamPipeIndex(False)).UpstreamJctIndex).Number, JctObj(PipeObj(Junction.GetDownstreamPipeIndex).DownstreamJctIndex).Number, If(curveName = "None", "", CStr(iPumpCurveNumber)), "", "", "")
                                 Else
                                     ' The pump link is written after AddUpstreamBookend and before
                                     ' AddDownstreamBookend. At this point nextOpenJctNumber - 1 is
@@ -227,7 +227,7 @@ Partial Friend Class TransferEPA_Form
                                     ' the number the downstream bookend is about to take. Moving
                                     ' either bookend call across this line shifts both link ends
                                     ' by one.
-                                    EPA_Info.AddPump(nextOptionPipeNumber, nextOpenJctNumber - 1, nextOpenJctNumber, iPumpCurveNumber, "", "", "")
+                                    EPA_Info.AddPump(nextOptionPipeNumber, nextOpenJctNumber - 1, nextOpenJctNumber, If(curveName = "None", "", CStr(iPumpCurveNumber)), "", "", "")
                                     nextOptionPipeNumber += 1
                                 End If
 
@@ -295,7 +295,7 @@ Partial Friend Class TransferEPA_Form
                         pipeID = Math.Round(UpP.ID * Convert_To_Feet(UpP.IDUnits) * 12, 2)
                         ' As for plain pipes above, only absolute roughness carries length units.
                         If UpP.RoughnessType = 0 Then
-                            pipeRoughness = Math.Round(UpP.Roughness * Convert_To_Feet(UpP.RoughnessUnits), 4)
+                            pipeRoughness = Math.Round(UpP.Roughness * Convert_To_Feet(UpP.RoughnessUnits) * 1000, 4)
                         Else
                             pipeRoughness = UpP.Roughness
                         End If
@@ -416,8 +416,8 @@ Partial Friend Class TransferEPA_Form
 
             'Set export options
             EPA_Info.SetTimeInfo("0", "1:00", "0:05", "1:00", "0:00", "1:00", "0:00", "12 am", "None")  'Report Time step defaults to hydraulic time step; report time only matters when creating new model
-            ' GPM selects US units, which is why lengths and roughness are in feet and diameters
-            ' in inches above.
+            ' GPM selects US units, which is why lengths are in feet, absolute roughness in
+            ' millifeet and diameters in inches above.
             EPA_Info.SetOptions("GPM", headLoss, 1, 1, 40, 0.001, 2, 10, 0, "Continue 10", 1, 1, 0.5, "None mg/L", 1, 0.01)
 
             ' Sections are only collected above and written in one step here. An exception before
