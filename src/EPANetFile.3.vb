@@ -82,12 +82,12 @@ Partial Class EPANetFile
                     If p.UpstreamJctIndex = 0 Then Throw New Exception("Export Error  - Pipe " & p.Number & " is not connected to an upstream junction.")
 
                     Pipe_Len_ft = Round(p.LengthTotal * Convert_To_Feet(p.LengthUnits), 4)
-                    ' The diameter goes to inches, so 0.5 ft becomes 6 in. Length and absolute
-                    ' roughness stay in feet. A Hazen-Williams coefficient has no units, so it
-                    ' is copied unchanged.
+                    ' The diameter goes to inches, so 0.5 ft becomes 6 in. Length stays in feet
+                    ' and absolute roughness goes to millifeet. A Hazen-Williams coefficient has
+                    ' no units, so it is copied unchanged.
                     Pipe_Dia_in = Round(p.ID * Convert_To_Feet(p.IDUnits) * 12, 4)
                     If p.RoughnessType = pipeFrictionType.AbsoluteSetting Then 'If roughness type is absolute
-                        Pipe_Rough = Round(p.Roughness * Convert_To_Feet(p.RoughnessUnits), 4)
+                        Pipe_Rough = Round(p.Roughness * Convert_To_Feet(p.RoughnessUnits) * 1000, 4)
                     Else
                         Pipe_Rough = p.Roughness
                     End If
@@ -264,7 +264,7 @@ Partial Class EPANetFile
                         Dim UpP As Pipe_Cls = PipeObj(junc.GetUpstreamPipeIndex(False))
                         Pipe_Dia_in = Round(UpP.ID * Convert_To_Feet(UpP.IDUnits) * 12, 2)
                         If UpP.RoughnessType = pipeFrictionType.AbsoluteSetting Then 'If roughness type is absolute
-                            Pipe_Rough = Round(UpP.Roughness * Convert_To_Feet(UpP.RoughnessUnits), 4)
+                            Pipe_Rough = Round(UpP.Roughness * Convert_To_Feet(UpP.RoughnessUnits) * 1000, 4)
                         Else
                             Pipe_Rough = UpP.Roughness
                         End If
