@@ -6,8 +6,8 @@ Partial Friend Class EPANetFile
         ''' <summary>
         ''' file is a file number opened with FileOpen. Print adds no line break, so each line
         ''' supplies its own vbCrLf. timeInfo and options must be set, while Nothing entries in the
-        ''' section arrays are skipped. CStr formats numbers with the current culture, so under a
-        ''' comma-decimal culture 1.5 is written as "1,5".
+        ''' section arrays are skipped. CStr formats numbers with the current culture, and
+        ''' CDecimalWrite turns its decimal mark into ".", so 1.5 is written as "1.5" under any culture.
         ''' </summary>
         Public Sub PrintExportFile(ByVal file As Integer)
             Dim i As Integer
@@ -21,7 +21,7 @@ Partial Friend Class EPANetFile
                 If Not j Is Nothing Then
                     ' The second tab leaves Pattern empty. Text after ";" is a comment in this
                     ' format, so the name is carried along but not read as data.
-                    Print(file, " " + CStr(j.Number) + Chr(9) + CStr(j.Elevation) + Chr(9) + CStr(j.BaseDemand) + Chr(9) + Chr(9) + ";" + j.Name + vbCrLf)
+                    Print(file, " " + CStr(j.Number) + Chr(9) + CDecimalWrite(CStr(j.Elevation)) + Chr(9) + CDecimalWrite(CStr(j.BaseDemand)) + Chr(9) + Chr(9) + ";" + j.Name + vbCrLf)
                 End If
             Next j
 
@@ -32,7 +32,7 @@ Partial Friend Class EPANetFile
             Print(file, ";ID" + Chr(9) + "Head" + Chr(9) + "Pattern" + vbCrLf)
             For Each res In reservoirs
                 If Not res Is Nothing Then
-                    Print(file, " " + CStr(res.Number) + Chr(9) + CStr(res.Head) + Chr(9) + ";" + vbCrLf)
+                    Print(file, " " + CStr(res.Number) + Chr(9) + CDecimalWrite(CStr(res.Head)) + Chr(9) + ";" + vbCrLf)
                 End If
             Next res
 
@@ -46,9 +46,9 @@ Partial Friend Class EPANetFile
                     ' leave the VolCurve column empty. Diameter is rounded to two places, e.g.
                     ' 12.3456 becomes 12.35.
                     If tank.CurveID.Length = 0 Then
-                        Print(file, " " + CStr(tank.Number) + Chr(9) + CStr(tank.BottomElevation) + Chr(9) + CStr(tank.InitWaterLvl) + Chr(9) + CStr(tank.MinWaterLvl) + Chr(9) + CStr(tank.MaxWaterLvl) + Chr(9) + CStr(System.Math.Round(tank.Diameter, 2)) + Chr(9) + CStr(0) + Chr(9) + Chr(9) + ";" + vbCrLf)
+                        Print(file, " " + CStr(tank.Number) + Chr(9) + CDecimalWrite(CStr(tank.BottomElevation)) + Chr(9) + CDecimalWrite(CStr(tank.InitWaterLvl)) + Chr(9) + CDecimalWrite(CStr(tank.MinWaterLvl)) + Chr(9) + CDecimalWrite(CStr(tank.MaxWaterLvl)) + Chr(9) + CDecimalWrite(CStr(System.Math.Round(tank.Diameter, 2))) + Chr(9) + CStr(0) + Chr(9) + Chr(9) + ";" + vbCrLf)
                     Else
-                        Print(file, " " + CStr(tank.Number) + Chr(9) + CStr(tank.BottomElevation) + Chr(9) + CStr(tank.InitWaterLvl) + Chr(9) + CStr(tank.MinWaterLvl) + Chr(9) + CStr(tank.MaxWaterLvl) + Chr(9) + CStr(System.Math.Round(tank.Diameter, 2)) + Chr(9) + CStr(0) + Chr(9) + tank.CurveID + Chr(9) + ";" + vbCrLf)
+                        Print(file, " " + CStr(tank.Number) + Chr(9) + CDecimalWrite(CStr(tank.BottomElevation)) + Chr(9) + CDecimalWrite(CStr(tank.InitWaterLvl)) + Chr(9) + CDecimalWrite(CStr(tank.MinWaterLvl)) + Chr(9) + CDecimalWrite(CStr(tank.MaxWaterLvl)) + Chr(9) + CDecimalWrite(CStr(System.Math.Round(tank.Diameter, 2))) + Chr(9) + CStr(0) + Chr(9) + tank.CurveID + Chr(9) + ";" + vbCrLf)
                     End If
                 End If
             Next tank
@@ -60,7 +60,7 @@ Partial Friend Class EPANetFile
                 If Not p Is Nothing Then
                     ' Minor loss is always written as 0, not p.MinorLoss. Status writes the enum
                     ' name, e.g. OPEN. Diameter and roughness are rounded to five places.
-                    Print(file, " " + CStr(p.Number) + Chr(9) + CStr(p.UpstreamNumber) + Chr(9) + CStr(p.DownstreamNumber) + Chr(9) + CStr(p.Length) + Chr(9) + CStr(System.Math.Round(p.Diameter, 5)) + "        " + Chr(9) + CStr(System.Math.Round(p.Roughness, 5)) + " " + Chr(9) + "0       " + Chr(9) + p.Status.ToString + Chr(9) + ";" + vbCrLf)
+                    Print(file, " " + CStr(p.Number) + Chr(9) + CStr(p.UpstreamNumber) + Chr(9) + CStr(p.DownstreamNumber) + Chr(9) + CDecimalWrite(CStr(p.Length)) + Chr(9) + CDecimalWrite(CStr(System.Math.Round(p.Diameter, 5))) + "        " + Chr(9) + CDecimalWrite(CStr(System.Math.Round(p.Roughness, 5))) + " " + Chr(9) + "0       " + Chr(9) + p.Status.ToString + Chr(9) + ";" + vbCrLf)
                 End If
             Next p
 
@@ -86,7 +86,7 @@ Partial Friend Class EPANetFile
             Print(file, ";ID" + Chr(9) + "Node1" + Chr(9) + "Node2" + Chr(9) + "Diameter" + Chr(9) + "Valve Type" + Chr(9) + "Valve Setting" + vbCrLf)
             For Each v In valves
                 If Not v Is Nothing Then
-                    Print(file, " " + CStr(v.Number) + Chr(9) + CStr(v.StartNode) + Chr(9) + CStr(v.EndNode) + Chr(9) + CStr(v.Diameter) + Chr(9) + v.ValveType.ToString + Chr(9) + CStr(v.ValveSetting) + Chr(9) + ";" + vbCrLf)
+                    Print(file, " " + CStr(v.Number) + Chr(9) + CStr(v.StartNode) + Chr(9) + CStr(v.EndNode) + Chr(9) + CDecimalWrite(CStr(v.Diameter)) + Chr(9) + v.ValveType.ToString + Chr(9) + CDecimalWrite(CStr(v.ValveSetting)) + Chr(9) + ";" + vbCrLf)
                 End If
             Next v
 
@@ -104,9 +104,9 @@ Partial Friend Class EPANetFile
                         ' When only Y is at or below that value, X is written alone.
                         If c.XValues(i) > GetSpecialOutputFlags(0, True) Then
                             If c.YValues(i) > GetSpecialOutputFlags(0, True) Then
-                                Print(file, c.CurveID + Chr(9) + CStr(c.XValues(i)) + Chr(9) + CStr(c.YValues(i)) + vbCrLf)
+                                Print(file, c.CurveID + Chr(9) + CDecimalWrite(CStr(c.XValues(i))) + Chr(9) + CDecimalWrite(CStr(c.YValues(i))) + vbCrLf)
                             Else
-                                Print(file, c.CurveID + Chr(9) + CStr(c.XValues(i)) + vbCrLf)
+                                Print(file, c.CurveID + Chr(9) + CDecimalWrite(CStr(c.XValues(i))) + vbCrLf)
                             End If
                         End If
                     Next
@@ -119,7 +119,7 @@ Partial Friend Class EPANetFile
             Print(file, ";ID" + Chr(9) + "Flow Coefficient" + vbCrLf)
             For Each e In emitters
                 If Not e Is Nothing Then
-                    Print(file, " " + CStr(e.Number) + Chr(9) + CStr(e.FlowCoefficient) + Chr(9) + ";" + vbCrLf)
+                    Print(file, " " + CStr(e.Number) + Chr(9) + CDecimalWrite(CStr(e.FlowCoefficient)) + Chr(9) + ";" + vbCrLf)
                 End If
             Next e
 
@@ -142,27 +142,27 @@ Partial Friend Class EPANetFile
             Print(file, "[OPTIONS]" + vbCrLf)
             Print(file, "Units            " & Chr(9) & options.Units & vbCrLf)
             Print(file, "Headloss         " & Chr(9) & options.HeadLossModel & vbCrLf)
-            Print(file, "Specific Gravity " & Chr(9) & CStr(options.SysSpecGrav) & vbCrLf)
-            Print(file, "Viscosity        " & Chr(9) & CStr(options.SysViscosity) & vbCrLf)
+            Print(file, "Specific Gravity " & Chr(9) & CDecimalWrite(CStr(options.SysSpecGrav)) & vbCrLf)
+            Print(file, "Viscosity        " & Chr(9) & CDecimalWrite(CStr(options.SysViscosity)) & vbCrLf)
             Print(file, "Trials           " & Chr(9) & CStr(options.Trials) & vbCrLf)
-            Print(file, "Accuracy         " & Chr(9) & CStr(options.Accuracy) & vbCrLf)
+            Print(file, "Accuracy         " & Chr(9) & CDecimalWrite(CStr(options.Accuracy)) & vbCrLf)
             Print(file, "CHECKFREQ        " & Chr(9) & CStr(options.CheckFrequency) & vbCrLf)
             Print(file, "MAXCHECK         " & Chr(9) & CStr(options.MaxCheck) & vbCrLf)
             Print(file, "DAMPLIMIT        " & Chr(9) & CStr(options.DampLimit) & vbCrLf)
             Print(file, "Unbalanced       " & Chr(9) & options.ActionIfUnbalanced & vbCrLf)
             Print(file, "Pattern          " & Chr(9) & CStr(options.Pattern) & vbCrLf)
-            Print(file, "Demand Multiplier" & Chr(9) & CStr(options.DemandMult) & vbCrLf)
-            Print(file, "Emitter Exponent " & Chr(9) & CStr(options.EmitterExp) & vbCrLf)
+            Print(file, "Demand Multiplier" & Chr(9) & CDecimalWrite(CStr(options.DemandMult)) & vbCrLf)
+            Print(file, "Emitter Exponent " & Chr(9) & CDecimalWrite(CStr(options.EmitterExp)) & vbCrLf)
             Print(file, "Quality          " & Chr(9) & options.Quality & vbCrLf)
-            Print(file, "Diffusivity      " & Chr(9) & CStr(options.Diffusivity) & vbCrLf)
-            Print(file, "Tolerance        " & Chr(9) & CStr(options.Tolerance) & vbCrLf)
+            Print(file, "Diffusivity      " & Chr(9) & CDecimalWrite(CStr(options.Diffusivity)) & vbCrLf)
+            Print(file, "Tolerance        " & Chr(9) & CDecimalWrite(CStr(options.Tolerance)) & vbCrLf)
             Print(file, vbCrLf)
             'Prints [COORDINATES] info
             Print(file, "[COORDINATES]" + vbCrLf)
             Print(file, ";Node" + Chr(9) + "X-Coord" + Chr(9) + "Y-Coord" + vbCrLf)
             For Each c In coord
                 If Not c Is Nothing Then
-                    Print(file, " " + CStr(c.Number) + Chr(9) + CStr(c.X) + Chr(9) + CStr(c.Y) + vbCrLf)
+                    Print(file, " " + CStr(c.Number) + Chr(9) + CDecimalWrite(CStr(c.X)) + Chr(9) + CDecimalWrite(CStr(c.Y)) + vbCrLf)
                 End If
             Next c
 
@@ -172,7 +172,7 @@ Partial Friend Class EPANetFile
             Print(file, ";Link ID" + Chr(9) + "X-Coord" + Chr(9) + "Y-Coord" + vbCrLf)
             For Each v In vertices
                 If Not v Is Nothing Then
-                    Print(file, " " + CStr(v.Number) + Chr(9) + CStr(v.X) + Chr(9) + CStr(v.Y) + vbCrLf)
+                    Print(file, " " + CStr(v.Number) + Chr(9) + CDecimalWrite(CStr(v.X)) + Chr(9) + CDecimalWrite(CStr(v.Y)) + vbCrLf)
                 End If
             Next v
 
@@ -183,7 +183,7 @@ Partial Friend Class EPANetFile
             For Each l In labels
                 If Not l Is Nothing Then
                     ' The quotes keep label text that contains spaces together as one field.
-                    Print(file, CStr(l.X) + Chr(9) + CStr(l.Y) + Chr(9) + Convert.ToChar(34) & l.Text & Convert.ToChar(34) + vbCrLf)
+                    Print(file, CDecimalWrite(CStr(l.X)) + Chr(9) + CDecimalWrite(CStr(l.Y)) + Chr(9) + Convert.ToChar(34) & l.Text & Convert.ToChar(34) + vbCrLf)
                 End If
             Next
 
@@ -321,13 +321,12 @@ Partial Friend Class EPANetFile
             ' Pairs are only collected here and nothing is removed until the scan ends, because
             ' removal shifts coord and would move the indexes under these loops. Each pair queues
             ' the later coordinate and the earlier one's name together, so the two queues stay in
-            ' step. With three junctions at one point, the third is queued twice, once against
-            ' each earlier one.
+            ' step. With three junctions at one point, the third is queued once, against the first.
             For i = 1 To coord.Length - 1
                 For j = i + 1 To coord.Length - 1 Step 1
                     ' Uses exact Double equality, so points that differ only by rounding are not
                     ' merged.
-                    If coord(j).X = coord(i).X And coord(j).Y = coord(i).Y And Not j = i Then 'jct overlaid
+                    If coord(j).X = coord(i).X And coord(j).Y = coord(i).Y And Not j = i And Not removeJcts.Contains(coord(j)) Then 'jct overlaid
                         removeJcts.Enqueue(coord(j))
                         removePipeValues.Enqueue(coord(i).Name)
                     End If
@@ -338,6 +337,7 @@ Partial Friend Class EPANetFile
             ' kept name paired with its removed coordinate.
             For Each c As EPA_Coordinate In removeJcts
                 Dim keptName As String = CStr(removePipeValues.Dequeue) 'name of the kept junction at this point
+                Dim keptJct As EPA_Jct = FindJctFromNameInFile(keptName)
                 Dim removePipeNum As Integer = -1 'this is the index of the pipe whose up/down stream values need to be set with removal of junction
                 ' Only one pipe is repointed: the lowest-index pipe naming this junction upstream,
                 ' or failing that, downstream. Any other pipe still attached to the removed
@@ -350,14 +350,13 @@ Partial Friend Class EPANetFile
                     removePipeNum = FindPipeFromDownstreamName(c.Name) 'Find in terms of upstream and downstream nodes, which pipe index points to the junction to be removed
                     pipeDir = "down"
                 End If
+                ' A kept name with no junction (NameInFile) leaves this node and its pipe as they are.
+                If removePipeNum > 0 AndAlso keptJct Is Nothing Then Continue For
                 If removePipeNum = 0 Then 'no pipe names this junction, so no pipe is repointed
                 ElseIf pipeDir = "up" Then ' set the correct pipe properties
-                    ' The kept coordinate's Name is looked up as a junction NameInFile, so the two
-                    ' names must agree. If they do not, FindJctFromNameInFile returns Nothing and
-                    ' reading .Number throws.
-                    pipes(removePipeNum).UpstreamNumber = FindJctFromNameInFile(keptName).Number 'Set upstream value (Node1) using name of the remaining junction based on removed junction's pipe number with name in file
+                    pipes(removePipeNum).UpstreamNumber = keptJct.Number 'Set upstream value (Node1) using name of the remaining junction based on removed junction's pipe number with name in file
                 Else
-                    pipes(removePipeNum).DownstreamNumber = FindJctFromNameInFile(keptName).Number 'Set downstream value (Node2) using name of the remaining junction based on removed junction's pipe number with name in file
+                    pipes(removePipeNum).DownstreamNumber = keptJct.Number 'Set downstream value (Node2) using name of the remaining junction based on removed junction's pipe number with name in file
                 End If
                 RemoveCommonJctUsingName(c.Name) 'Removes jct from common jct (allJcts) array
                 RemoveCoordUsingName(c.Name) 'Remove the coordinate 
