@@ -45,6 +45,13 @@ Partial Friend Class VisualReportControl_Form
             If components IsNot Nothing Then
                 components.Dispose()
             End If
+            brName.Dispose()
+            brData.Dispose()
+            brIcon.Dispose()
+            brNum.Dispose()
+            brSelect.Dispose()
+            brHiLite.Dispose()
+            brHiLiteText.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub
