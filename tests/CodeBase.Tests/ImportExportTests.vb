@@ -236,6 +236,36 @@ Public Class ImportExportTests
         Assert.That(Ids("[JUNCTIONS]"), Has.Member("2"), String.Join(vbLf, Lines))
     End Sub
 
+    ' L2: File > Export EPANET writes an absolute (D-W) roughness in millifeet, as the format reads
+    ' it: 0.00015 ft is written as 0.15.
+    <Test>
+    Public Sub EpanetExportWritesAbsoluteRoughnessInMillifeet()
+        Dim Row As String() = ExportOnePipe("1000", Sub()
+                                                         PipeObj(1).RoughnessType = 0
+                                                         PipeObj(1).RoughnessUnits = "feet"
+                                                         PipeObj(1).Roughness = 0.00015F
+                                                     End Sub)
+        Assert.That(Double.Parse(Row(5), Globalization.CultureInfo.InvariantCulture), [Is].EqualTo(0.15).Within(0.000001), String.Join(" ", Row))
+    End Sub
+
+    ' L2: under a culture whose decimal mark is a comma, File > Export EPANET still writes numbers
+    ' with a point: a pipe of 1000.5 ft is written as 1000.5.
+    <Test>
+    Public Sub EpanetExportWritesDecimalPointsUnderACommaCulture()
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            ' As in a program started under that culture, whose DecimalSymbol is read at start.
+            Dim Row As String() = ExportOnePipe("1000.5", Sub()
+                                                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                                                               DecimalSymbol = GetDecimalSymbol()
+                                                           End Sub)
+            Assert.That(Row(3), [Is].EqualTo("1000.5"), String.Join(" ", Row))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            DecimalSymbol = GetDecimalSymbol()
+        End Try
+    End Sub
+
     ' Pipe layout import of a network input file (EPANetFile): a valve whose ID is 100000 or
     ' more is read like any other valve: it is in the valve list and among the junctions as a valve.
     <Test>
@@ -544,6 +574,23 @@ Public Class ImportExportTests
             Closer.Dispose()
         End Try
         Return Messages
+    End Function
+
+    ''' <summary>Imports a reservoir and a junction joined by one pipe of the given length into a new
+    ''' model, runs BeforeExport, exports the model and returns the fields of its one pipe row.</summary>
+    Private Function ExportOnePipe(Length As String, BeforeExport As Action) As String()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "one-pipe.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", " 2  10  5  ;", "", "[RESERVOIRS]", " 1  100  ;", "",
+            "[PIPES]", " 1  1  2  " & Length & "  12  100  0  Open  ;", "", "[COORDINATES]", " 1  0  100", " 2  100  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        BeforeExport()
+        Dim Out As String = Path.Combine(mFolder, "one-pipe-out.inp")
+        Assert.That(RunTransferEpa("MNU_File_ExportEPA", Out, Function(F) F.BTN_Export), Has.Some.Contains("The export was successful."))
+        Return File.ReadAllLines(Out).SkipWhile(Function(L) L.Trim() <> "[PIPES]").Skip(1) _
+            .First(Function(L) L.Trim().Length > 0 AndAlso Not L.Trim().StartsWith(";")).Split({" "c, vbTab(0)}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
     ''' <summary>Answers the next showing of a file dialog with a file path and its Open button
