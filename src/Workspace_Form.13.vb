@@ -570,7 +570,13 @@ Partial Class Workspace_Form
                                 .RoughnessType = 3 'is Hazen-Williams 
                             ElseIf import.options.HeadLossModel = "D-W" Then 'Darcy-Weisback
                                 .RoughnessType = 0 'is Darcy-Weisback
-                                .RoughnessUnits = "feet"
+                                ' EPANET gives D-W roughness in millifeet, or in mm for SI units.
+                                If UnitType = EPA_UnitType.Imperial Then
+                                    .Roughness = Pipe1.Roughness / 1000
+                                    .RoughnessUnits = "feet"
+                                Else
+                                    .RoughnessUnits = "mm"
+                                End If
 
                             End If
 
