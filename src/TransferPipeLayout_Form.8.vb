@@ -340,7 +340,7 @@ Partial Friend Class TransferPipeLayout_Form
                                 .IDUnits = CMB_ImportDiameterUnits.Text
 
                                 ' Roughness is copied without conversion. Only the D-W model also
-                                ' sets its units, to feet.
+                                ' sets its units: EPANET gives them in millifeet, or in mm for SI units.
                                 .Roughness = pobj.EPAPipe.Roughness
 
                                 'RoughnessType 0 = D-W Chezy-Manning, 3 = H-W
@@ -348,7 +348,12 @@ Partial Friend Class TransferPipeLayout_Form
                                 If EPA.EPAInfo.options.HeadLossModel = "H-W" Then .RoughnessType = 3
                                 If EPA.EPAInfo.options.HeadLossModel = "D-W" Then
                                     .RoughnessType = 0
-                                    .RoughnessUnits = "feet"
+                                    If et = EPA_UnitType.Imperial Then
+                                        .Roughness = pobj.EPAPipe.Roughness / 1000
+                                        .RoughnessUnits = "feet"
+                                    Else
+                                        .RoughnessUnits = "mm"
+                                    End If
                                 End If
                                 .Losses = pobj.EPAPipe.MinorLoss
                                 ' The loss string is only built for a minor loss above zero.
