@@ -400,10 +400,10 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
         Dim hi As TreeListHitInfo = TargetTreeList.CalcHitInfo(e.Location)
         If hi.Node Is Nothing Then
             hovernode = Nothing
-            Exit Sub
         Else
             hovernode = hi.Node
         End If
+        TargetTreeList.Invalidate()
     End Sub
     ''' <summary>
     ''' Replaces the selection. Hidden rows are never selected. With listing from all scenarios off,
