@@ -190,6 +190,21 @@ Public Class ImportExportTests
         Assert.That(Flow.JFlowKnown.Flow, [Is].EqualTo(100000).Within(1))
     End Sub
 
+    ' L1: a D-W roughness is read in millifeet, the unit the export writes it in.
+    <Test>
+    Public Sub EpanetImportReadsAbsoluteRoughnessInMillifeet()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "dw.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  5  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  0.15  0  Open  ;", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  D-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Assert.That(PipeObj(1).Roughness * Convert_To_Feet(PipeObj(1).RoughnessUnits), [Is].EqualTo(0.00015).Within(0.000001))
+    End Sub
+
     ' L1: a pump with a head curve keeps a flow unit for its flow and takes the head unit.
     <Test>
     Public Sub EpanetImportGivesAPumpCurveFlowAndHeadUnits()
