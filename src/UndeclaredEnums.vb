@@ -1957,7 +1957,8 @@ End Enum
 
 ''' <summary>Used in Pump_Form.21.vb.</summary>
 Public Enum EventOperators_Enum
-    Equal
+    ' "Equal To" is operator 2 and sits at list index 2 (optOperatorTypeEqual; the twin forms compare 2).
+    Equal = 2
 End Enum
 
 ''' <summary>Used in Pipe_Form.2.vb.</summary>
@@ -3395,9 +3396,10 @@ End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
 Public Enum ObjOptimizeFlagEnum
-    objoptimizeFlag_DoNotInclude
-    objoptimizeFlag_CostReportOnly
-    objoptimizeFlag_IncludeAll
+    ' The values Tank_Form.9.vb:258-264 stores in OptimizeFlag: 0 not included, 2 cost report only, 3 all.
+    objoptimizeFlag_DoNotInclude = 0
+    objoptimizeFlag_CostReportOnly = 2
+    objoptimizeFlag_IncludeAll = 3
 End Enum
 
 ''' <summary>Used in HeatExchanger_Form.10.vb.</summary>
@@ -5159,9 +5161,10 @@ End Enum
 
 ''' <summary>Used in Tank_Form.7.vb.</summary>
 Public Enum IncludeInCostConstants
-    DoNotInclude
-    IncludeInTotalCost
-    CostReportOnly
+    ' The values Tank_Form.9.vb:258-264 stores in OptimizeFlag: 0 not included, 3 all, 2 cost report only.
+    DoNotInclude = 0
+    IncludeInTotalCost = 3
+    CostReportOnly = 2
 End Enum
 
 ''' <summary>Used in ComponentData.8.vb.</summary>

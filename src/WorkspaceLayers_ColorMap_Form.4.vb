@@ -409,15 +409,18 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
                     If IsNameParam(GroupEnum, n) Then
                         Continue For
                     End If
-                    ' A second parameter with the same display name gets a trailing space added to
-                    ' its key, so both get rows and both names read the same in the grid. A third
-                    ' with that name would hit the spaced key already present, and SortedList.Add
-                    ' throws.
+                    ' A parameter with an already used display name gets trailing spaces added to
+                    ' its key until it is unique, so all get rows and all names read the same in
+                    ' the grid.
                     If dictTempResults.ContainsKey(.OutputCtrlName) Then
-                        dictTempResults.Add(.OutputCtrlName + " ", CInt(GroupEnum).ToString() + "|" + n.ToString())
+                        Dim dupKey As String = .OutputCtrlName + " "
+                        Do While dictTempResults.ContainsKey(dupKey)
+                            dupKey &= " "
+                        Loop
+                        dictTempResults.Add(dupKey, CInt(GroupEnum).ToString() + "|" + n.ToString())
                         listTempDisplayLabels.Add(.OutputCtrlName + "|" + CInt(GroupEnum).ToString() + "|" + n.ToString())
 
-                        dictunit.Add(.OutputCtrlName + " ", .UnitType)
+                        dictunit.Add(dupKey, .UnitType)
                     Else
                         ' Each value is "group|index", for example "3|12", so a checked row can be
                         ' traced back to ParamGroup(n). SortedList orders the rows by display
@@ -466,9 +469,9 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         Next
 
         ' The search for the header starts one row above the last row. So this needs at least one
-        ' child row under the new header. If every parameter was filtered out, the last row is the
-        ' header itself, and the search moves on to the previous group's header.
-        GRD_AvailableParameters.Cell(CellPropertySettings.flexcpChecked, GetGroupHeaderRowFromChildRow(GRD_AvailableParameters, GRD_AvailableParameters.Rows - 1), 0) = CheckEnum.None
+        ' child row under the new header. If every parameter was filtered out, there is no child
+        ' row, so the header check is left as it is.
+        If dictTempResults.Count > 0 Then GRD_AvailableParameters.Cell(CellPropertySettings.flexcpChecked, GetGroupHeaderRowFromChildRow(GRD_AvailableParameters, GRD_AvailableParameters.Rows - 1), 0) = CheckEnum.None
 
         ' Once the object count passes, the group is recorded as available even when NumParams is
         ' 0 or every parameter was filtered out.

@@ -112,7 +112,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
     End Sub
 
     ''' <summary>
-    ''' Only the hovered node is recorded here. No repaint is requested.
+    ''' The hovered node is recorded here and the list is repainted so the highlight follows it.
     ''' </summary>
     Private Sub TreeList_MouseMove(sender As Object, e As MouseEventArgs) Handles TreeList_Jcts.MouseMove, TreeList_Pipes.MouseMove
         Dim tl As TreeList = sender
@@ -122,6 +122,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         Else
             hovernode = hitinfo.Node
         End If
+        tl.Invalidate()
 
 
     End Sub
@@ -150,9 +151,13 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
             If Not e.Column Is cl_JctLabelVisibility OrElse CurrentLayerRow Is Nothing OrElse Not CHK_MatchConnectedObjects.Checked Then Exit Sub
         End If
         If e.Node Is hovernode Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(229, 241, 249)), e.Bounds)
+            Using b As New SolidBrush(Color.FromArgb(229, 241, 249))
+                e.Graphics.FillRectangle(b, e.Bounds)
+            End Using
         ElseIf e.Node.IsSelected Then
-            e.Graphics.FillRectangle(New SolidBrush(TreeList_Pipes.ViewInfo.PaintAppearance.SelectedRow.BackColor), e.Bounds)
+            Using b As New SolidBrush(TreeList_Pipes.ViewInfo.PaintAppearance.SelectedRow.BackColor)
+                e.Graphics.FillRectangle(b, e.Bounds)
+            End Using
         End If
         ' The cell is painted with a fixed image, and Handled stops the normal check editor from
         ' being drawn over it.
@@ -284,15 +289,16 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         clr_JctColorHeader.EditValue = Color.Transparent
         TreeList_Jcts.PostEditor()
         TreeList_Jcts.CloseEditor()
-        ' The colour lookup runs for every node, not only selected ones, so every node's tag must
-        ' resolve to a junction through JctIndexFromTag.
+        ' The colour lookup runs for every node, not only selected ones. A junction from another
+        ' scenario (index 0) takes its type from the tag register.
         If Not LoadFlag Then
             For Each n As TreeListNode In TreeList_Jcts.Nodes
                 Dim T As Integer = n.GetValue(cl_JctTag)
-                Dim c As System.Drawing.Color = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).RevertDefaultColor
+                Dim Ty As Integer = If(CInt(n.GetValue(cl_JctIndex)) > 0, JctObj(JctIndexFromTag(T)).JctType, JctTagRegister(JctTagRegister.GetTagRegIndex(T)).ObjJctType)
+                Dim c As System.Drawing.Color = ToolboxData(Ty).RevertDefaultColor
                 ' A type with no revert colour (Color.Empty) falls back to its built-in default
                 ' colour.
-                If c = Color.Empty Then c = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).RENVEVIADefaultColor
+                If c = Color.Empty Then c = ToolboxData(Ty).RENVEVIADefaultColor
                 If n.IsSelected Then
                     n.SetValue(cl_JctColor, c)   'use default color
                     n.SetValue(cl_JctSize, tbr_JctSizeHeader.Value)
@@ -344,7 +350,8 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         If Not LoadFlag Then
             For Each n As TreeListNode In TreeList_Jcts.Nodes
                 Dim IntJctTag As Integer = n.GetValue(cl_JctTag)
-                Dim c As System.Drawing.Color = ToolboxData(JctObj(JctIndexFromTag(IntJctTag)).JctType).RENVEVIADefaultColor
+                Dim Ty As Integer = If(CInt(n.GetValue(cl_JctIndex)) > 0, JctObj(JctIndexFromTag(IntJctTag)).JctType, JctTagRegister(JctTagRegister.GetTagRegIndex(IntJctTag)).ObjJctType)
+                Dim c As System.Drawing.Color = ToolboxData(Ty).RENVEVIADefaultColor
                 If n.IsSelected Then
                     n.SetValue(cl_JctColor, c)
                     n.SetValue(cl_JctSize, tbr_JctSizeHeader.Value)
@@ -456,6 +463,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         tbr_PipeThicknessDefault.Value = 3
         clr_PipeColorDefault.EditValue = Color.Gray
         tbr_JctSizeDefault.Value = 4
+        SettingsSave(False)
     End Sub
 
     Private Sub tb_DefaultsJctLayer_Click(sender As Object, e As EventArgs) Handles tb_DefaultsJctLayer.Click
@@ -468,7 +476,8 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                 Dim T As Integer = n.GetValue(cl_JctTag)
                 ' Each junction gets its own type's user default colour; the header colour is only
                 ' set to Transparent.
-                Dim c As Color = ToolboxData(JctObj(JctIndexFromTag(T)).JctType).UserDefaultColor
+                Dim Ty As Integer = If(CInt(n.GetValue(cl_JctIndex)) > 0, JctObj(JctIndexFromTag(T)).JctType, JctTagRegister(JctTagRegister.GetTagRegIndex(T)).ObjJctType)
+                Dim c As Color = ToolboxData(Ty).UserDefaultColor
                 If n.IsSelected Then
                     n.SetValue(cl_JctColor, c)
                     n.SetValue(cl_JctSize, tbr_JctSizeHeader.Value)

@@ -172,6 +172,58 @@ Public Class ImportExportTests
         Assert.That(Names, Has.None.EqualTo("50"), String.Join(", ", Names))
     End Sub
 
+    ' L1: in a million-litres-per-day network an assigned flow comes in as litres per hour
+    ' (2.4 MLD is 100,000 liter/hr), not as a million times its value in another unit.
+    <Test>
+    Public Sub EpanetImportGivesAnMldFlowItsUnits()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "mld.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  2.4  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  2  1  1000  300  100  0  Open  ;", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  100  100", " 2  0  100", "",
+            "[OPTIONS]", " Units  MLD", " Headloss  H-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Dim Flow As JunctionCommon = Enumerable.Range(1, MaxJctIndex).Select(Function(J) JctObj(J)).Single(Function(J) J.JctType = JunctionTypeEnum.FLOW_KNOWN)
+        Assert.That(Flow.JFlowKnown.FlowUnits, [Is].EqualTo("liter/hr"))
+        Assert.That(Flow.JFlowKnown.Flow, [Is].EqualTo(100000).Within(1))
+    End Sub
+
+    ' L1: a D-W roughness is read in millifeet, the unit the export writes it in.
+    <Test>
+    Public Sub EpanetImportReadsAbsoluteRoughnessInMillifeet()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "dw.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  5  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  0.15  0  Open  ;", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  D-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Assert.That(PipeObj(1).Roughness * Convert_To_Feet(PipeObj(1).RoughnessUnits), [Is].EqualTo(0.00015).Within(0.000001))
+    End Sub
+
+    ' L1: a pump with a head curve keeps a flow unit for its flow and takes the head unit.
+    <Test>
+    Public Sub EpanetImportGivesAPumpCurveFlowAndHeadUnits()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "pump.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  0  ;", " 3  10  5  ;", "",
+            "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
+            "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  100  0  Open  ;", "",
+            "[PUMPS]", ";ID  Node1  Node2  Parameters", " 9  2  3  HEAD C1  ;", "",
+            "[CURVES]", ";ID  X-Value  Y-Value", " C1  100  50", "",
+            "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", " 3  200  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        Dim Pump As JunctionCommon = Enumerable.Range(1, MaxJctIndex).Select(Function(J) JctObj(J)).Single(Function(J) J.JctType = JunctionTypeEnum.PUMP)
+        Assert.That(Pump.JPump.FlowUnits, [Is].EqualTo("gal/min"))
+        Assert.That(Pump.JPump.PressureUnits, [Is].EqualTo("feet"))
+    End Sub
+
     ' L2: File > Export EPANET writes an assigned-flow junction as a junction with that flow as its
     ' demand, not as a reservoir whose head is the flow.
     <Test>
@@ -197,6 +249,36 @@ Public Class ImportExportTests
             .Select(Function(L) L.Split({" "c, vbTab(0)}, StringSplitOptions.RemoveEmptyEntries)(0)).ToList()
         Assert.That(Ids("[RESERVOIRS]"), Has.No.Member("2"), String.Join(vbLf, Lines))
         Assert.That(Ids("[JUNCTIONS]"), Has.Member("2"), String.Join(vbLf, Lines))
+    End Sub
+
+    ' L2: File > Export EPANET writes an absolute (D-W) roughness in millifeet, as the format reads
+    ' it: 0.00015 ft is written as 0.15.
+    <Test>
+    Public Sub EpanetExportWritesAbsoluteRoughnessInMillifeet()
+        Dim Row As String() = ExportOnePipe("1000", Sub()
+                                                         PipeObj(1).RoughnessType = 0
+                                                         PipeObj(1).RoughnessUnits = "feet"
+                                                         PipeObj(1).Roughness = 0.00015F
+                                                     End Sub)
+        Assert.That(Double.Parse(Row(5), Globalization.CultureInfo.InvariantCulture), [Is].EqualTo(0.15).Within(0.000001), String.Join(" ", Row))
+    End Sub
+
+    ' L2: under a culture whose decimal mark is a comma, File > Export EPANET still writes numbers
+    ' with a point: a pipe of 1000.5 ft is written as 1000.5.
+    <Test>
+    Public Sub EpanetExportWritesDecimalPointsUnderACommaCulture()
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            ' As in a program started under that culture, whose DecimalSymbol is read at start.
+            Dim Row As String() = ExportOnePipe("1000.5", Sub()
+                                                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                                                               DecimalSymbol = GetDecimalSymbol()
+                                                           End Sub)
+            Assert.That(Row(3), [Is].EqualTo("1000.5"), String.Join(" ", Row))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            DecimalSymbol = GetDecimalSymbol()
+        End Try
     End Sub
 
     ' Pipe layout import of a network input file (EPANetFile): a valve whose ID is 100000 or
@@ -507,6 +589,23 @@ Public Class ImportExportTests
             Closer.Dispose()
         End Try
         Return Messages
+    End Function
+
+    ''' <summary>Imports a reservoir and a junction joined by one pipe of the given length into a new
+    ''' model, runs BeforeExport, exports the model and returns the fields of its one pipe row.</summary>
+    Private Function ExportOnePipe(Length As String, BeforeExport As Action) As String()
+        StartProgram()
+        NewModel()
+        Dim Inp As String = Path.Combine(mFolder, "one-pipe.inp")
+        File.WriteAllLines(Inp, {"[JUNCTIONS]", " 2  10  5  ;", "", "[RESERVOIRS]", " 1  100  ;", "",
+            "[PIPES]", " 1  1  2  " & Length & "  12  100  0  Open  ;", "", "[COORDINATES]", " 1  0  100", " 2  100  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+        BeforeExport()
+        Dim Out As String = Path.Combine(mFolder, "one-pipe-out.inp")
+        Assert.That(RunTransferEpa("MNU_File_ExportEPA", Out, Function(F) F.BTN_Export), Has.Some.Contains("The export was successful."))
+        Return File.ReadAllLines(Out).SkipWhile(Function(L) L.Trim() <> "[PIPES]").Skip(1) _
+            .First(Function(L) L.Trim().Length > 0 AndAlso Not L.Trim().StartsWith(";")).Split({" "c, vbTab(0)}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
     ''' <summary>Answers the next showing of a file dialog with a file path and its Open button
