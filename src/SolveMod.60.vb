@@ -203,15 +203,7 @@ Partial Module SolveMod
             If Abs(QStdMakeup(j)) > 0 Then
                 QForPipe = QStdMakeup(j)
                 Dum += QForPipe
-                If QStdMakeup(j) > 0 Then
-                    If JctObj(j).JctType = 1 Then
-                        GetJctOutputVars(HMakeup, 19, "BTU/lbm", j, True, -1, False, 3, True)
-                    Else
-                        GetJctOutputVars(HMakeup, 19, "BTU/lbm", j, True, -1, False, 3, True)
-                    End If
-                Else
-                    GetJctOutputVars(HMakeup, 19, "BTU/lbm", j, True, -1, False, 3, True)
-                End If
+                GetJctOutputVars(HMakeup, 19, "BTU/lbm", j, True, -1, False, 3, True)
                 ' Specific enthalpy in BTU/lbm times mass flow gives BTU/s, which is converted to
                 ' the energy column units. For example, 100 BTU/lbm at 2 lbm/s is 200 BTU/s before
                 ' conversion.
