@@ -112,12 +112,6 @@ Friend Class TransEventManager_Form
             CurrentSimpleEventIndex = FindIndexToSelectAfterDeletion(TransientEventSimpleListLocal, CurrentSimpleEventIndex)
             ReloadSimpleEventListBox(CurrentSimpleEventIndex)
             EventMultiCondition_UCTree.ReloadMultiConditionEvents(0)
-            If LST_SimpleEvents.Items.Count > 0 Then
-                ' The final selection is the event chosen above, which ReloadSimpleEventListBox has
-                ' already loaded into the editor.
-                Me.LST_SimpleEvents.RENVEVIAListSetSelectedItem(CInt(CurrentSimpleEventIndex.Substring(1)), True)
-                Me.LST_SimpleEvents_SelectedIndexChanged(Nothing, Nothing)
-            End If
             EventMultiCondition_UCTree.CheckIcons(EventMultiCondition_UCTree.tvw_Events.FocusedNode)
         End If
     End Sub
