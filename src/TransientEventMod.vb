@@ -783,7 +783,14 @@ Module TransientEventMod
         End If
         'fix areas where deleted junctions will appear in string as -1
         'and where there are errors in event value units in strings
-        Return System.Text.RegularExpressions.Regex.Replace(RetStr.ToString, "-1(?![0-9.,E])", "").Replace("  ", " ")
+        Return StripUnsetMarkers(RetStr.ToString)
+    End Function
+    ''' <summary>
+    ''' Removes every "-1" that is not part of a longer number (an unset marker), and turns each
+    ''' double space left behind into one.
+    ''' </summary>
+    Friend Function StripUnsetMarkers(EventText As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(EventText, "-1(?![0-9.,E])", "").Replace("  ", " ")
     End Function
     ''' <summary>
     ''' Adds the IDs of simple events under the given multi-condition event whose parameter matches,

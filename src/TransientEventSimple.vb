@@ -243,9 +243,8 @@ If Data.EventFirstObject IsNot Nothing AndAlso Data.EventFirstObject <> -1 Then
 End If
 End If
 
-' Every "-1" not followed by more digits is removed to hide unset markers, and each
-' double space left behind becomes one.
-Return System.Text.RegularExpressions.Regex.Replace(Out.ToString, "-1(?![\d.,E])", "").Replace("  ", " ")
+' Unset "-1" markers are removed, as in the junctions' event text.
+Return StripUnsetMarkers(Out.ToString)
 End Function
 
 Friend Function BuildData() As String
