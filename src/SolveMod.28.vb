@@ -397,7 +397,6 @@ Partial Module SolveMod
                         FlowVariable = FindFlowVariable(JctIndex, PipeIndex, FlowType, mdot, PipeAreaForLoss, -1)
                         Index = FindPipeEndpoint(PipeIndex, JctIndex)
                         If LossType = 3 And FlowType = modSolverData.CurveFitTypeEnum.Q_Factor Then
-                            Index = FindPipeEndpoint(PipeIndex, JctIndex)
                             ' For this loss type a volumetric flow is divided by the reference
                             ' density ratio before the curve is read. The result is multiplied
                             ' back by the same ratio afterwards.
@@ -411,7 +410,6 @@ Partial Module SolveMod
                                 Value = .GetInterpolatedValueSolverUnits(FlowVariable, 1, True, 0, False, False, False)
                                 Value = Rho1 * Value
                                 If LossType = 3 Then
-                                    Index = FindPipeEndpoint(PipeIndex, JctIndex)
                                     Value = Value * JctObj(JctIndex).RefDensityRatio(DensityStaticInPipe(PipeIndex, Index, mdot))
                                 End If
                                 If mdot <> 0 Then

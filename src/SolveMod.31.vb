@@ -711,9 +711,6 @@ Partial Module SolveMod
                             'This now covers multiphase junction total flow thru
                             TempArray(x) = GetSpecialOutputFlags(3, False)
                         Else
-                            ' Through-flow is read from the first open upstream pipe. The sign
-                            ' comes from SecondPipe, which is +1 except for type 16.
-                            TempPipeIndex = JctObj(JctIndex).GetFirstOpenUpstreamPipeIndex(False)
 
 
                             If ConvertUnits Then
@@ -747,6 +744,8 @@ Partial Module SolveMod
                                 End If
 
                             End If
+                            ' Through-flow is read from the first open upstream pipe. The sign
+                            ' comes from SecondPipe, which is +1 except for type 16.
                             TempPipeIndex = JctObj(JctIndex).GetFirstOpenUpstreamPipeIndex(False)
 
                             ' Type 16 takes its sign from the signed pipe index. If the chosen
