@@ -132,7 +132,6 @@ Friend Class SizingCandidateSets_UC
                 If DialogResult = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 End If
-                FORMSizingPanel.SetModelSaveFlag()
                 For localPipeIndex = 1 To MaxPipeIndex
                     If PipeObj(localPipeIndex).PipeSizeRangeName = DeletedSetName Then
                         ' Pipes refer to a set by name, not by index, so clearing the name is what
