@@ -326,7 +326,7 @@ Partial Friend Class EPANetFile
                 For j = i + 1 To coord.Length - 1 Step 1
                     ' Uses exact Double equality, so points that differ only by rounding are not
                     ' merged.
-                    If coord(j).X = coord(i).X And coord(j).Y = coord(i).Y And Not j = i And Not removeJcts.Contains(coord(j)) Then 'jct overlaid
+                    If coord(j).X = coord(i).X AndAlso coord(j).Y = coord(i).Y AndAlso Not j = i AndAlso Not removeJcts.Contains(coord(j)) Then 'jct overlaid
                         removeJcts.Enqueue(coord(j))
                         removePipeValues.Enqueue(coord(i).Name)
                     End If
