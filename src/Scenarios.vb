@@ -35,7 +35,6 @@ Partial Friend Class Scenario
 
         Dim Heading As String
         Dim NumOptCtrlLinesLoad As Integer
-        Dim Index As Integer
         Dim ObjCat_Found As Boolean
         Dim ThisLineIsObjCat As Boolean
         Dim FirstEntry As String
@@ -101,7 +100,6 @@ Partial Friend Class Scenario
                 '  (if any) since the costing data is  dependent on this value (and the cost setup may be placed
                 '  in the data lines before the opt level info line).
                 NumOLines = 0
-                FirstEntry = ""
                 For Each OptKey As String In New List(Of String)(mvarOptCtrlData.Keys)
                     ThisLineIsObjCat = False
                     ObjCat_Found = False

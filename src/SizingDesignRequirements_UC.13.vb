@@ -329,7 +329,6 @@ Partial Friend Class SizingDesignRequirements_UC
 
             'Mouse is over a checkbox. Find the first checked checkbox above this one.
             'No checkbox likely to be present in Row 0, header.
-            count = .RowData(DRA_MouseRow)
             'Find beginning of section.
             Dim Index As Integer
             For Index = DRA_MouseRow To 1 Step -1
