@@ -398,12 +398,13 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
         Dim TargetTreeList As TreeList = CType(sender, TreeList)
 
         Dim hi As TreeListHitInfo = TargetTreeList.CalcHitInfo(e.Location)
+        Dim PreviousHoverNode As TreeListNode = hovernode
         If hi.Node Is Nothing Then
             hovernode = Nothing
         Else
             hovernode = hi.Node
         End If
-        TargetTreeList.Invalidate()
+        If hovernode IsNot PreviousHoverNode Then TargetTreeList.Invalidate()
     End Sub
     ''' <summary>
     ''' Replaces the selection. Hidden rows are never selected. With listing from all scenarios off,

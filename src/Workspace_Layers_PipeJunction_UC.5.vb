@@ -112,17 +112,19 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
     End Sub
 
     ''' <summary>
-    ''' The hovered node is recorded here and the list is repainted so the highlight follows it.
+    ''' The hovered node is recorded here, and the list is repainted when it changes so the
+    ''' highlight follows it.
     ''' </summary>
     Private Sub TreeList_MouseMove(sender As Object, e As MouseEventArgs) Handles TreeList_Jcts.MouseMove, TreeList_Pipes.MouseMove
         Dim tl As TreeList = sender
         Dim hitinfo As TreeListHitInfo = tl.CalcHitInfo(e.Location)
+        Dim PreviousHoverNode As TreeListNode = hovernode
         If hitinfo.Node Is Nothing Then
             hovernode = Nothing
         Else
             hovernode = hitinfo.Node
         End If
-        tl.Invalidate()
+        If hovernode IsNot PreviousHoverNode Then tl.Invalidate()
 
 
     End Sub
