@@ -36,12 +36,10 @@ Partial Friend Class Workspace_Form
                         ' finds it.
                         If Not IO.File.Exists(ActualFilePath) Then
                             ActualFilePath = ProjectPathName & "\" & IO.Path.GetFileName(ActualFilePath)
-                            If BackgroundPicture.Img Is Nothing Then BackgroundPicture.Img = New Bitmap(ActualFilePath)
-                        Else
-                            ' The bitmap is only created when none is held yet, so an image
-                            ' already loaded is kept and only its path is updated.
-                            If BackgroundPicture.Img Is Nothing Then BackgroundPicture.Img = New Bitmap(ActualFilePath)
                         End If
+                        ' The bitmap is only created when none is held yet, so an image
+                        ' already loaded is kept and only its path is updated.
+                        If BackgroundPicture.Img Is Nothing Then BackgroundPicture.Img = New Bitmap(ActualFilePath)
                         BackgroundPicture.ImagePath = ActualFilePath
 
                         ' The picture object records memory trouble in a flag instead of throwing,
