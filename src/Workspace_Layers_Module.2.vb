@@ -99,8 +99,6 @@ Partial Module Workspace_Layers_Module
                     End If
                 End If
             Next
-            MinDiameter = WorkspacePref.MinDiameter
-            MaxDiameter = WorkspacePref.MaxDiameter
 
             Dim VarianceMinimumThickness As Double
             Dim VarianceMaximumThickness As Double

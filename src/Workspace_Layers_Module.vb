@@ -252,7 +252,7 @@ Partial Module Workspace_Layers_Module
                                 NewRow.Visible = ObjRowUnMapped.Visible
                             Else
                                 If LayerSettingsRow.JunctionColor = -1 Then
-                                    NewRow.Color = ColorTranslator.ToOle(ToolboxData(JctObj(Workspace_Mod.JctIndexFromTag(JTag)).JctType).UserDefaultColor)
+                                    NewRow.Color = ColorTranslator.ToOle(ToolboxData(JctObj(pindx).JctType).UserDefaultColor)
                                 Else
                                     NewRow.Color = LayerSettingsRow.JunctionColor
                                 End If

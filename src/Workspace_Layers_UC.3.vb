@@ -233,7 +233,6 @@ Partial Public Class Workspace_Layers_UC
             ' node's index.
             TreeList_Layer.MoveNode(dragNode, hoveredNode.ParentNode)
             Dim newFolder = GetFolderByLayerID(hoveredNode.GetValue(cl_LayerID))
-            Dim folderID As Integer = newFolder.FolderID
             Dim dragFolder = GetFolderByLayerID(dragNode.GetValue(cl_LayerID))
             If dragFolder.FolderID <> -1 Then
                 MoveLayerToFolder(dragNode.GetValue(cl_LayerID), dragFolder.FolderID, newFolder.FolderID)
