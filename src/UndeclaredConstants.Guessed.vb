@@ -58,10 +58,10 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const TransEvent_StepsCompleted As Integer = 3
     Friend Const TransEvent_Cycle As Integer = 4
     Friend Const TransEventOp_ValueBetween As Integer = 5
-    ' Not guessed: the OptimizeFlag values Tank_Form.9.vb:258-264 stores (0 not included, 2 cost report only, 3 all).
-    Friend Const AutoSizeDoNotSize As Integer = 0
-    Friend Const AutoSizeRunReport As Integer = 2
-    Friend Const AutoSizeActive As Integer = 3
+    ' Not guessed: the OptimizeFlag values of ObjOptimizeFlagEnum.
+    Friend Const AutoSizeDoNotSize As Integer = ObjOptimizeFlagEnum.objoptimizeFlag_DoNotInclude
+    Friend Const AutoSizeRunReport As Integer = ObjOptimizeFlagEnum.objoptimizeFlag_CostReportOnly
+    Friend Const AutoSizeActive As Integer = ObjOptimizeFlagEnum.objoptimizeFlag_IncludeAll
 
     ' First used in CodeBase.Units_Mod.vb.
     Friend Const BOILOFF_VALVE As Integer = 0

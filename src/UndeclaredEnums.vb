@@ -5161,10 +5161,9 @@ End Enum
 
 ''' <summary>Used in Tank_Form.7.vb.</summary>
 Public Enum IncludeInCostConstants
-    ' The values Tank_Form.9.vb:258-264 stores in OptimizeFlag: 0 not included, 3 all, 2 cost report only.
-    DoNotInclude = 0
-    IncludeInTotalCost = 3
-    CostReportOnly = 2
+    DoNotInclude = ObjOptimizeFlagEnum.objoptimizeFlag_DoNotInclude
+    IncludeInTotalCost = ObjOptimizeFlagEnum.objoptimizeFlag_IncludeAll
+    CostReportOnly = ObjOptimizeFlagEnum.objoptimizeFlag_CostReportOnly
 End Enum
 
 ''' <summary>Used in ComponentData.8.vb.</summary>
