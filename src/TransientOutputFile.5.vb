@@ -478,6 +478,17 @@ Partial Friend Class TransientOutputFile
         End If
     End Sub
 
+    ''' <summary>
+    ''' In a text file each record is one line: goes back to the start and passes over the lines
+    ''' before the given record, so the next LineInput reads it.
+    ''' </summary>
+    Private Sub SeekAsciiRecord(ByVal RecordNum As Long)
+        Seek(OutFileNum, 1)
+        For LineCnt As Long = 1 To RecordNum - 1
+            LineInput(OutFileNum)
+        Next
+    End Sub
+
     Private Sub ReadRecord(ByVal RecordNum As Long, ByRef TempSingle As Single)
         ' Position 0 stands for a parameter that was not stored. It yields 0 without touching the
         ' file.
@@ -490,11 +501,8 @@ Partial Friend Class TransientOutputFile
             ' value was written at.
             FileGet(OutFileNum, TempSingle, RecordNum)
         Else 'NOTE: NOT tested; don't think Seek command worked with text files
-            Seek(OutFileNum, 1)
+            SeekAsciiRecord(RecordNum)
             Dim StringValue As String
-            For LineCnt As Long = 1 To RecordNum - 1
-                LineInput(OutFileNum)
-            Next
             ' A text file holds one value per line, matching the PrintLine calls on the write
             ' side.
             StringValue = LineInput(OutFileNum)

@@ -369,10 +369,7 @@ Partial Class TransientOutputFile
         If ASCIIFile Then
             ' In text mode each record is one line, so the lines before the record from GetRecord
             ' are passed over from the start before its line is read.
-            Seek(OutFileNum, 1)
-            For LineCnt As Long = 1 To record - 1
-                LineInput(OutFileNum)
-            Next
+            SeekAsciiRecord(record)
             Dim OneLine As String = LineInput(OutFileNum)
             ' A blank line reads as 0.
             If String.IsNullOrWhiteSpace(OneLine) Then

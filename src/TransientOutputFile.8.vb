@@ -649,10 +649,7 @@ Err_Renamed:
                 If Not ASCIIFile Then
                     FileGet(OutFileNum, TempInt, recPos)
                 Else
-                    Seek((OutFileNum), 1)
-                    For LineCnt As Long = 1 To recPos - 1
-                        LineInput(OutFileNum)
-                    Next
+                    SeekAsciiRecord(recPos)
                     CurrentString = LineInput(OutFileNum)
                     If Not (String.IsNullOrWhiteSpace(CurrentString)) Then
                         TempInt = CInt(CurrentString)

@@ -440,10 +440,7 @@ Partial Friend Class TransientOutputFile
                 Else
                     ' ASCII files hold one record per line, so the lines before that record are
                     ' passed over from the start and its line is read.
-                    Seek(OutFileNum, 1)
-                    For LineCnt As Long = 1 To TempRecNum - 1
-                        LineInput(OutFileNum)
-                    Next
+                    SeekAsciiRecord(TempRecNum)
                     Dim Dumstr = LineInput(OutFileNum)
                 End If
 
@@ -682,10 +679,7 @@ Partial Friend Class TransientOutputFile
                 If Not ASCIIFile Then
                     FileGet(OutFileNum, SingleVar, Rec)
                 Else
-                    Call Seek(OutFileNum, 1) 'Pass over the lines before the record, then input it and parse it
-                    For LineCnt As Long = 1 To Rec - 1
-                        LineInput(OutFileNum)
-                    Next
+                    SeekAsciiRecord(Rec) 'Pass over the lines before the record, then input it and parse it
                     Dim RecLine = LineInput(OutFileNum)
                     ' A blank ASCII line reads as 0.
                     If Not String.IsNullOrWhiteSpace(RecLine) Then
