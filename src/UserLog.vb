@@ -412,13 +412,7 @@ Module UserLog
         End Select
 
         'get the log entry
-        Dim lngReturn As Integer = GetPrivateProfileString("USAGE LOG", strSearchKey, "*Error*", _
-         objString, objString.Capacity, LogFilePath)
-        Do While lngReturn >= objString.Capacity - 1
-            objString.Capacity *= 2
-            lngReturn = GetPrivateProfileString("USAGE LOG", strSearchKey, "*Error*", _
-             objString, objString.Capacity, LogFilePath)
-        Loop
+        Dim lngReturn As Integer = ReadWholeLogValue("USAGE LOG", strSearchKey, objString, LogFilePath)
         Dim strEntry As String = TrimNulls(objString.ToString)
 
         Dim bolErrorInLog As Boolean = False
@@ -612,13 +606,7 @@ Module UserLog
                 strTemp = "User" & ToSTR(liCount1)
 
                 'get the log entry
-                lngReturn = GetPrivateProfileString("USAGE LOG", strTemp, "*Error*", _
-                 objString, objString.Capacity, LogFilePath)
-                Do While lngReturn >= objString.Capacity - 1
-                    objString.Capacity *= 2
-                    lngReturn = GetPrivateProfileString("USAGE LOG", strTemp, "*Error*", _
-                     objString, objString.Capacity, LogFilePath)
-                Loop
+                lngReturn = ReadWholeLogValue("USAGE LOG", strTemp, objString, LogFilePath)
                 strEntry = objString.ToString
                 strEntrystring = TrimNulls(strEntry)
 
@@ -1351,13 +1339,7 @@ Module UserLog
 		'read each value into the array
 		For ndx = 1 To intCurrCnt
 			strKeyword = "User" & ToSTR(ndx)
-			lngRet = GetPrivateProfileString("CURRENT USER INFO", strKeyword, "*Error*", _
-			   objString, objString.Capacity, LogFilePath)
-			Do While lngRet >= objString.Capacity - 1
-				objString.Capacity *= 2
-				lngRet = GetPrivateProfileString("CURRENT USER INFO", strKeyword, "*Error*", _
-				   objString, objString.Capacity, LogFilePath)
-			Loop
+			lngRet = ReadWholeLogValue("CURRENT USER INFO", strKeyword, objString, LogFilePath)
 			strEntry = objString.ToString
 			sCurrentLog(ndx) = TrimNulls(strEntry)
 		Next ndx
@@ -1919,4 +1901,16 @@ Module UserLog
 
     End Sub
 
+    ''' <summary>
+    ''' Reads one value of the log file into the buffer, doubling the buffer until the whole
+    ''' value fits ("*Error*" when the key is missing). Returns the length read.
+    ''' </summary>
+    Private Function ReadWholeLogValue(Section As String, Key As String, Buffer As Text.StringBuilder, LogFilePath As String) As Integer
+        Dim Length As Integer = GetPrivateProfileString(Section, Key, "*Error*", Buffer, Buffer.Capacity, LogFilePath)
+        Do While Length >= Buffer.Capacity - 1
+            Buffer.Capacity *= 2
+            Length = GetPrivateProfileString(Section, Key, "*Error*", Buffer, Buffer.Capacity, LogFilePath)
+        Loop
+        Return Length
+    End Function
 End Module
