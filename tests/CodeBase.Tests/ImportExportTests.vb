@@ -176,16 +176,12 @@ Public Class ImportExportTests
     ' (2.4 MLD is 100,000 liter/hr), not as a million times its value in another unit.
     <Test>
     Public Sub EpanetImportGivesAnMldFlowItsUnits()
-        StartProgram()
-        NewModel()
-        Dim Inp As String = Path.Combine(mFolder, "mld.inp")
-        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  2.4  ;", "",
+        ImportEpa("mld.inp", "[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  2.4  ;", "",
             "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
             "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  2  1  1000  300  100  0  Open  ;", "",
             "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  100  100", " 2  0  100", "",
-            "[OPTIONS]", " Units  MLD", " Headloss  H-W", "", "[END]"})
-        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
-        Dim Flow As JunctionCommon = Enumerable.Range(1, MaxJctIndex).Select(Function(J) JctObj(J)).Single(Function(J) J.JctType = JunctionTypeEnum.FLOW_KNOWN)
+            "[OPTIONS]", " Units  MLD", " Headloss  H-W", "", "[END]")
+        Dim Flow As JunctionCommon = OnlyJunction(JunctionTypeEnum.FLOW_KNOWN)
         Assert.That(Flow.JFlowKnown.FlowUnits, [Is].EqualTo("liter/hr"))
         Assert.That(Flow.JFlowKnown.Flow, [Is].EqualTo(100000).Within(1))
     End Sub
@@ -193,33 +189,25 @@ Public Class ImportExportTests
     ' L1: a D-W roughness is read in millifeet, the unit the export writes it in.
     <Test>
     Public Sub EpanetImportReadsAbsoluteRoughnessInMillifeet()
-        StartProgram()
-        NewModel()
-        Dim Inp As String = Path.Combine(mFolder, "dw.inp")
-        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  5  ;", "",
+        ImportEpa("dw.inp", "[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  5  ;", "",
             "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
             "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  0.15  0  Open  ;", "",
             "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", "",
-            "[OPTIONS]", " Units  GPM", " Headloss  D-W", "", "[END]"})
-        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+            "[OPTIONS]", " Units  GPM", " Headloss  D-W", "", "[END]")
         Assert.That(PipeObj(1).Roughness * Convert_To_Feet(PipeObj(1).RoughnessUnits), [Is].EqualTo(0.00015).Within(0.000001))
     End Sub
 
     ' L1: a pump with a head curve keeps a flow unit for its flow and takes the head unit.
     <Test>
     Public Sub EpanetImportGivesAPumpCurveFlowAndHeadUnits()
-        StartProgram()
-        NewModel()
-        Dim Inp As String = Path.Combine(mFolder, "pump.inp")
-        File.WriteAllLines(Inp, {"[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  0  ;", " 3  10  5  ;", "",
+        ImportEpa("pump.inp", "[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  0  ;", " 3  10  5  ;", "",
             "[RESERVOIRS]", ";ID  Head  Pattern", " 1  100  ;", "",
             "[PIPES]", ";ID  Node1  Node2  Length  Diameter  Roughness  MinorLoss  Status", " 1  1  2  1000  12  100  0  Open  ;", "",
             "[PUMPS]", ";ID  Node1  Node2  Parameters", " 9  2  3  HEAD C1  ;", "",
             "[CURVES]", ";ID  X-Value  Y-Value", " C1  100  50", "",
             "[COORDINATES]", ";Node  X-Coord  Y-Coord", " 1  0  100", " 2  100  100", " 3  200  100", "",
-            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
-        RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
-        Dim Pump As JunctionCommon = Enumerable.Range(1, MaxJctIndex).Select(Function(J) JctObj(J)).Single(Function(J) J.JctType = JunctionTypeEnum.PUMP)
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]")
+        Dim Pump As JunctionCommon = OnlyJunction(JunctionTypeEnum.PUMP)
         Assert.That(Pump.JPump.FlowUnits, [Is].EqualTo("gal/min"))
         Assert.That(Pump.JPump.PressureUnits, [Is].EqualTo("feet"))
     End Sub
@@ -593,14 +581,24 @@ Public Class ImportExportTests
 
     ''' <summary>Imports a reservoir and a junction joined by one pipe of the given length into a new
     ''' model, runs BeforeExport, exports the model and returns the fields of its one pipe row.</summary>
-    Private Function ExportOnePipe(Length As String, BeforeExport As Action) As String()
+    ''' <summary>Starts the program with a new model and brings in an EPANET input file of the
+    ''' given lines through File > Import EPANET.</summary>
+    Private Sub ImportEpa(FileName As String, ParamArray Lines() As String)
         StartProgram()
         NewModel()
-        Dim Inp As String = Path.Combine(mFolder, "one-pipe.inp")
-        File.WriteAllLines(Inp, {"[JUNCTIONS]", " 2  10  5  ;", "", "[RESERVOIRS]", " 1  100  ;", "",
-            "[PIPES]", " 1  1  2  " & Length & "  12  100  0  Open  ;", "", "[COORDINATES]", " 1  0  100", " 2  100  100", "",
-            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]"})
+        Dim Inp As String = Path.Combine(mFolder, FileName)
+        File.WriteAllLines(Inp, Lines)
         RunTransferEpa("MNU_File_ImportEPA", Inp, Function(F) F.Btn_Import)
+    End Sub
+
+    Private Shared Function OnlyJunction(JctType As JunctionTypeEnum) As JunctionCommon
+        Return Enumerable.Range(1, MaxJctIndex).Select(Function(J) JctObj(J)).Single(Function(J) J.JctType = JctType)
+    End Function
+
+    Private Function ExportOnePipe(Length As String, BeforeExport As Action) As String()
+        ImportEpa("one-pipe.inp", "[JUNCTIONS]", " 2  10  5  ;", "", "[RESERVOIRS]", " 1  100  ;", "",
+            "[PIPES]", " 1  1  2  " & Length & "  12  100  0  Open  ;", "", "[COORDINATES]", " 1  0  100", " 2  100  100", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "", "[END]")
         BeforeExport()
         Dim Out As String = Path.Combine(mFolder, "one-pipe-out.inp")
         Assert.That(RunTransferEpa("MNU_File_ExportEPA", Out, Function(F) F.BTN_Export), Has.Some.Contains("The export was successful."))

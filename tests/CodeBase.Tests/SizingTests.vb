@@ -348,23 +348,16 @@ Public Class SizingTests
             Dim Requirements = CType(ShownPage(), SizingDesignRequirements_UC)
             ' A new requirement; then its row clicked, which enables Rename, and Rename with
             ' "Renamed" typed.
-            For Each Clicked In {Requirements.BTN_NewDR, Requirements.BTN_RenameDR}
-                Log = RunWithDialogs(Sub()
-                                         If Clicked Is Requirements.BTN_RenameDR Then
-                                             ClickCell(Requirements.GRD_DesignRequirements, 1, 1)
-                                             GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Requirements.GRD_DesignRequirements, {EventArgs.Empty})
-                                         End If
-                                         Clicked.PerformClick()
-                                     End Sub,
-                    Function(F)
-                        If Not TypeOf F Is General_Textbox_Form Then Return False
-                        If Clicked Is Requirements.BTN_RenameDR Then CType(F, General_Textbox_Form).TXT_Name.Text = "Renamed"
-                        CType(F, General_Textbox_Form).BTN_OK.PerformClick()
-                        Return True
-                    End Function)
-                Assert.That(Log.Failure, [Is].Null)
-                Assert.That(Log.Messages, [Is].Empty)
-            Next
+            Log = RunWithDialogs(Sub() Requirements.BTN_NewDR.PerformClick(), AnswerName())
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Log.Messages, [Is].Empty)
+            Log = RunWithDialogs(Sub()
+                                     ClickCell(Requirements.GRD_DesignRequirements, 1, 1)
+                                     GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Requirements.GRD_DesignRequirements, {EventArgs.Empty})
+                                     Requirements.BTN_RenameDR.PerformClick()
+                                 End Sub, AnswerName("Renamed"))
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That(Log.Messages, [Is].Empty)
             Assert.That(JctConstraints.ConstraintSet(1).SetName, [Is].EqualTo("Renamed"))
             With Requirements.GRD_DesignReqApplication
                 Assert.That({CStr(.TextMatrix(0, 1)), CStr(.TextMatrix(0, 2))}, [Is].EqualTo({"Junction" & vbCrLf & "Type", "Renamed"}))
@@ -400,11 +393,7 @@ Public Class SizingTests
         For Each Name In Names
             Log = RunWithDialogs(Sub() Sets.BTN_NewSet.PerformClick(),
                 Function(F)
-                    If TypeOf F Is General_Textbox_Form Then
-                        CType(F, General_Textbox_Form).TXT_Name.Text = Name
-                        CType(F, General_Textbox_Form).BTN_OK.PerformClick()
-                        Return True
-                    End If
+                    If AnswerName(Name)(F) Then Return True
                     Dim Create = TryCast(F, CreateCandidateSet_Form)
                     If Create Is Nothing Then Return False
                     Create.CMB_PipeMaterials.SelectedIndex = Create.CMB_PipeMaterials.RENVEVIAList.Select(Function(Item) Item.Name).ToList().IndexOf("Steel")
@@ -451,13 +440,7 @@ Public Class SizingTests
         Dim Log = RunWithDialogs(Sub()
                                      SelectCandidateSet(Sets, 1)
                                      Sets.BTN_RenameSet.PerformClick()
-                                 End Sub,
-            Function(F)
-                If Not TypeOf F Is General_Textbox_Form Then Return False
-                CType(F, General_Textbox_Form).TXT_Name.Text = "Set B"
-                CType(F, General_Textbox_Form).BTN_OK.PerformClick()
-                Return True
-            End Function)
+                                 End Sub, AnswerName("Set B"))
         Assert.That(Log.Failure, [Is].Null)
         Assert.That(String.Join(" | ", Log.Messages), Does.Contain("A Candidate Set with the name Set B already exists."))
         Assert.That({PipeSizeRange(1).Name, PipeSizeRange(2).Name}, [Is].EqualTo({"Set A", "Set B"}))

@@ -280,11 +280,15 @@ Public Class SteadyRunTests
     ''' shipped standard fluid library, run through the Run command; View Output is pressed.
     ''' </summary>
     Private Sub RunOnePipeAirModel()
+        BuildOnePipeAirModel()
+        RunToCompletion("SteadyRun")
+    End Sub
+
+    Private Sub BuildOnePipeAirModel()
         Api = NewAirModel()
         AddAssignedPressure(Api, 1, 100, 200, "100")
         AddAssignedPressure(Api, 2, 500, 200, "90")
         AddPipe(Api, 1, 1, 2, "1000")
-        RunToCompletion("SteadyRun")
     End Sub
 
     <TearDown>
@@ -316,10 +320,7 @@ Public Class SteadyRunTests
         RunOnePipeAirModel()
         Dim Passes As Integer = TotalFlowIterations
         NewModelClearingOutput()
-        Api = NewAirModel()
-        AddAssignedPressure(Api, 1, 100, 200, "100")
-        AddAssignedPressure(Api, 2, 500, 200, "90")
-        AddPipe(Api, 1, 1, 2, "1000")
+        BuildOnePipeAirModel()
         Dim OldMax As Integer = ComponentData.SolutionData.MaxIterations
         ComponentData.SolutionData.MaxIterations = Passes
         Try

@@ -127,6 +127,16 @@ Friend Module TestDialogs
         GetType(Label).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(L, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Answers a name window with OK, after typing the name when one is given.</summary>
+    Friend Function AnswerName(Optional ByVal Name As String = Nothing) As Func(Of Form, Boolean)
+        Return Function(F As Form) As Boolean
+                   If Not TypeOf F Is General_Textbox_Form Then Return False
+                   If Name IsNot Nothing Then CType(F, General_Textbox_Form).TXT_Name.Text = Name
+                   CType(F, General_Textbox_Form).BTN_OK.PerformClick()
+                   Return True
+               End Function
+    End Function
+
     ''' <summary>Answers a file window with a path.</summary>
     Friend Function AnswerFile(ByVal FilePath As String) As Func(Of Form, Boolean)
         Return Function(F As Form) As Boolean

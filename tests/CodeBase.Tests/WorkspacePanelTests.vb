@@ -90,13 +90,7 @@ Public Class WorkspacePanelTests
         NewAirModel()
         Dim Layers As Workspace_Layers_UC = FORMMDI.WorkspaceLayers
         Dim NewAlertLayer = Function(Name As String)
-                                Dim Log = RunWithDialogs(Sub() Layers.bbNewDesignAlert.PerformClick(),
-                                                         Function(F As Form)
-                                                             If Not TypeOf F Is General_Textbox_Form Then Return False
-                                                             CType(F, General_Textbox_Form).TXT_Name.Text = Name
-                                                             CType(F, General_Textbox_Form).BTN_OK.PerformClick()
-                                                             Return True
-                                                         End Function)
+                                Dim Log = RunWithDialogs(Sub() Layers.bbNewDesignAlert.PerformClick(), AnswerName(Name))
                                 Assert.That(Log.Failure, [Is].Null)
                                 Return CType(Layers.TreeList_Layer.FocusedNode.Tag, Workspace_Layers_DS.LayerRow).LayerID
                             End Function
