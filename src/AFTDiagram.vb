@@ -33,7 +33,7 @@ Imports Northwoods.Go.Draw
     ''' <summary>
     ''' This initializer reads the base GridLineColor at construction.
     ''' </summary>
-    Private mDradaVanLineColor As Color = GridLineColor
+    Private mRENVEVIAGridLineColor As Color = GridLineColor
     Friend Property AFTListPipesSelected As New List(Of AFTView_Pipe)
     Friend Property AFTListJunctionsSelected As New List(Of AFTView_Junction)
     Friend Property AFTBoundsSelectedPipes As New AFTBounds
@@ -1220,14 +1220,14 @@ Imports Northwoods.Go.Draw
     ''' The color is stored separately so GridStyle can restore it after None has made the lines
     ''' transparent.
     ''' </summary>
-    Friend Property DradaVanLineColor As Color
+    Friend Property RENVEVIAGridLineColor As Color
         Get
-            Return mDradaVanLineColor
+            Return mRENVEVIAGridLineColor
         End Get
         Set(value As Color)
             GridLineColor = value
             GridMajorLineColor = value
-            mDradaVanLineColor = value
+            mRENVEVIAGridLineColor = value
         End Set
     End Property
 
@@ -1242,8 +1242,8 @@ Imports Northwoods.Go.Draw
                 GridMajorLineColor = Color.Transparent
             Else
                 MyBase.GridStyle = value
-                GridLineColor = mDradaVanLineColor
-                GridMajorLineColor = mDradaVanLineColor
+                GridLineColor = mRENVEVIAGridLineColor
+                GridMajorLineColor = mRENVEVIAGridLineColor
             End If
         End Set
     End Property

@@ -29,7 +29,7 @@ Partial Class AS_AdvancedControlsUC
         Me.LBL_Description = New System.Windows.Forms.Label()
         Me.LBL_AdvParams = New System.Windows.Forms.Label()
         Me.BTN_AdvDefaults = New System.Windows.Forms.Button()
-        Me.GRD_AdvancedParams = New CodeBase.DradaVan()
+        Me.GRD_AdvancedParams = New CodeBase.RENVEVIAGrid()
         CType(Me.GRD_AdvancedParams, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -165,7 +165,7 @@ Partial Class AS_AdvancedControlsUC
     Public WithEvents BTN_AdvUserDefault As Button
     Public WithEvents LBL_NumericalInfo As Label
     Public WithEvents BTN_AdvSetAsDefault As Button
-    Public WithEvents GRD_AdvancedParams As DradaVan
+    Public WithEvents GRD_AdvancedParams As RENVEVIAGrid
     Public WithEvents LBL_Description As Label
     Public WithEvents LBL_AdvParams As Label
     Public WithEvents BTN_AdvDefaults As Button

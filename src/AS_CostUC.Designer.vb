@@ -22,18 +22,18 @@ Partial Class AS_CostUC
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents OPT_EnergyCostSource_ThisInformation As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_EnergyCostSource_CostDatabases As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EnergyMonetaryUnit As CodeBase.SelteVel
-    Public WithEvents CMB_EnergyCostPerUnits As CodeBase.SelteVel
+    Public WithEvents CMB_EnergyMonetaryUnit As CodeBase.UnitComboBox
+    Public WithEvents CMB_EnergyCostPerUnits As CodeBase.UnitComboBox
 	Public WithEvents TXT_EnergyCost As System.Windows.Forms.TextBox
 	Public WithEvents LBL_EnergyExplanation As System.Windows.Forms.Label
 	Public WithEvents LBL_EnergyPer As System.Windows.Forms.Label
 	Public WithEvents LBL_EnergyCost As System.Windows.Forms.Label
 	Public WithEvents FRM_EnergyCost As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_MaxInitialCost As System.Windows.Forms.TextBox
-	Public WithEvents CMB_RatePerPeriod As CodeBase.SelteVel
+	Public WithEvents CMB_RatePerPeriod As CodeBase.UnitComboBox
 	Public WithEvents TXT_InflationRate As System.Windows.Forms.TextBox
 	Public WithEvents TXT_InterestRate As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SystemLifeUnits As CodeBase.SelteVel
+    Public WithEvents CMB_SystemLifeUnits As CodeBase.UnitComboBox
 	Public WithEvents TXT_Life As System.Windows.Forms.TextBox
 	Public WithEvents LBL_Percent_Inflation As System.Windows.Forms.Label
 	Public WithEvents LBL_Percent_Interest As System.Windows.Forms.Label
@@ -75,7 +75,7 @@ Partial Class AS_CostUC
     Friend WithEvents mMaximumInitialCost As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAllData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mEnergyCosts As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents CMB_MaxInitialCostUnits As CodeBase.SelteVel
+    Public WithEvents CMB_MaxInitialCostUnits As CodeBase.UnitComboBox
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents BTN_SameAsParent As CodeBase.AFTButtonSplit
@@ -95,19 +95,19 @@ Partial Class AS_CostUC
         Me.FRM_EnergyCost = New System.Windows.Forms.GroupBox
         Me.OPT_EnergyCostSource_ThisInformation = New System.Windows.Forms.RadioButton
         Me.OPT_EnergyCostSource_CostDatabases = New System.Windows.Forms.RadioButton
-        Me.CMB_EnergyMonetaryUnit = New CodeBase.SelteVel
-        Me.CMB_EnergyCostPerUnits = New CodeBase.SelteVel
+        Me.CMB_EnergyMonetaryUnit = New CodeBase.UnitComboBox
+        Me.CMB_EnergyCostPerUnits = New CodeBase.UnitComboBox
         Me.TXT_EnergyCost = New System.Windows.Forms.TextBox
         Me.LBL_EnergyExplanation = New System.Windows.Forms.Label
         Me.LBL_EnergyPer = New System.Windows.Forms.Label
         Me.LBL_EnergyCost = New System.Windows.Forms.Label
         Me.FRM_SystemLife = New System.Windows.Forms.GroupBox
-        Me.CMB_MaxInitialCostUnits = New CodeBase.SelteVel
+        Me.CMB_MaxInitialCostUnits = New CodeBase.UnitComboBox
         Me.TXT_MaxInitialCost = New System.Windows.Forms.TextBox
-        Me.CMB_RatePerPeriod = New CodeBase.SelteVel
+        Me.CMB_RatePerPeriod = New CodeBase.UnitComboBox
         Me.TXT_InflationRate = New System.Windows.Forms.TextBox
         Me.TXT_InterestRate = New System.Windows.Forms.TextBox
-        Me.CMB_SystemLifeUnits = New CodeBase.SelteVel
+        Me.CMB_SystemLifeUnits = New CodeBase.UnitComboBox
         Me.TXT_Life = New System.Windows.Forms.TextBox
         Me.LBL_Percent_Inflation = New System.Windows.Forms.Label
         Me.LBL_Percent_Interest = New System.Windows.Forms.Label

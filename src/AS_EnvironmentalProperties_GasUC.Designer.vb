@@ -34,10 +34,10 @@ Partial Class AS_EnvironmentalProperties_GasUC
 	Public WithEvents LBL_AccelerationComment As System.Windows.Forms.Label
     Public WithEvents FRM_Environment As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_AtmosphericPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_AtmosphericPressureUnits As CodeBase.SelteVel
-    Public WithEvents CMB_STPTemperatureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_AtmosphericPressureUnits As CodeBase.UnitComboBox
+    Public WithEvents CMB_STPTemperatureUnits As CodeBase.UnitComboBox
 	Public WithEvents TXT_STPTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_STPPressureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_STPPressureUnits As CodeBase.UnitComboBox
 	Public WithEvents TXT_STPPressure As System.Windows.Forms.TextBox
 	Public WithEvents LBL_Temperature As System.Windows.Forms.Label
 	Public WithEvents LBL_Pressure As System.Windows.Forms.Label
@@ -63,11 +63,11 @@ Partial Class AS_EnvironmentalProperties_GasUC
         Me.LBL_Gravity = New System.Windows.Forms.Label
         Me.LBL_AccelerationComment = New System.Windows.Forms.Label
         Me.TXT_AtmosphericPressure = New System.Windows.Forms.TextBox
-        Me.CMB_AtmosphericPressureUnits = New CodeBase.SelteVel
+        Me.CMB_AtmosphericPressureUnits = New CodeBase.UnitComboBox
         Me.FRM_StandardConditions = New System.Windows.Forms.GroupBox
-        Me.CMB_STPTemperatureUnits = New CodeBase.SelteVel
+        Me.CMB_STPTemperatureUnits = New CodeBase.UnitComboBox
         Me.TXT_STPTemperature = New System.Windows.Forms.TextBox
-        Me.CMB_STPPressureUnits = New CodeBase.SelteVel
+        Me.CMB_STPPressureUnits = New CodeBase.UnitComboBox
         Me.TXT_STPPressure = New System.Windows.Forms.TextBox
         Me.LBL_Temperature = New System.Windows.Forms.Label
         Me.LBL_Pressure = New System.Windows.Forms.Label

@@ -47,10 +47,10 @@ Partial Class AS_Fluid_GasUC
     Public WithEvents LBL_AccelerationComment As System.Windows.Forms.Label
     Public WithEvents FRM_Environment As System.Windows.Forms.GroupBox
     Public WithEvents TXT_AtmosphericPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_AtmosphericPressureUnits As SelteVel
-    Public WithEvents CMB_STPTemperatureUnits As SelteVel
+    Public WithEvents CMB_AtmosphericPressureUnits As UnitComboBox
+    Public WithEvents CMB_STPTemperatureUnits As UnitComboBox
     Public WithEvents TXT_STPTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_STPPressureUnits As SelteVel
+    Public WithEvents CMB_STPPressureUnits As UnitComboBox
     Public WithEvents TXT_STPPressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_Temperature As System.Windows.Forms.Label
     Public WithEvents LBL_Pressure As System.Windows.Forms.Label

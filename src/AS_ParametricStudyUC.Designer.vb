@@ -49,8 +49,8 @@ Partial Class AS_ParametricStudyUC
     Friend WithEvents LBL_Start As Label
     Friend WithEvents LBL_Distribution As Label
     Friend WithEvents CMB_Distribution As ComboBox
-    Friend WithEvents CMB_ParamUnits As SelteVel
-    Friend WithEvents CMB_TimeLimitUnits As SelteVel
+    Friend WithEvents CMB_ParamUnits As UnitComboBox
+    Friend WithEvents CMB_TimeLimitUnits As UnitComboBox
     Friend WithEvents GRP_Distribution As GroupBox
     Friend WithEvents TXT_ParamAux2 As TextBox
     Friend WithEvents TXT_ParamAux1 As TextBox

@@ -26,11 +26,11 @@ Partial Class AS_PressureTemperatureLimitsUC
         Me.FRM_GlobalPressureLimits = New GroupBox
         Me.TXT_MaximumPressureLimit = New TextBox
         Me.TXT_MinimumPressureLimit = New TextBox
-        Me.CMB_PressureLimitUnits = New SelteVel
+        Me.CMB_PressureLimitUnits = New UnitComboBox
         Me.LBL_MaximumPressureLimit = New Label
         Me.LBL_MinimumPressureLimit = New Label
         Me.FRM_GlobalTemperatureLimits = New GroupBox
-        Me.CMB_TemperatureLimitUnits = New SelteVel
+        Me.CMB_TemperatureLimitUnits = New UnitComboBox
         Me.TXT_MinimumTemperatureLimit = New TextBox
         Me.TXT_MaximumTemperatureLimit = New TextBox
         Me.LBL_MinimumTemperatureLimit = New Label
@@ -245,11 +245,11 @@ Partial Class AS_PressureTemperatureLimitsUC
     Public WithEvents FRM_GlobalPressureLimits As System.Windows.Forms.GroupBox
     Public WithEvents TXT_MaximumPressureLimit As TextBox
     Public WithEvents TXT_MinimumPressureLimit As TextBox
-    Public WithEvents CMB_PressureLimitUnits As SelteVel
+    Public WithEvents CMB_PressureLimitUnits As UnitComboBox
     Public WithEvents LBL_MaximumPressureLimit As Label
     Public WithEvents LBL_MinimumPressureLimit As Label
     Public WithEvents FRM_GlobalTemperatureLimits As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_TemperatureLimitUnits As SelteVel
+    Public WithEvents CMB_TemperatureLimitUnits As UnitComboBox
     Public WithEvents TXT_MinimumTemperatureLimit As TextBox
     Public WithEvents TXT_MaximumTemperatureLimit As TextBox
     Public WithEvents LBL_MinimumTemperatureLimit As Label

@@ -21,7 +21,7 @@ Partial Class AS_SolutionMethodUC
     Public WithEvents FRM_MaxIterations As GroupBox
     Public WithEvents TXT_MaximumPressureLimit As TextBox
     Public WithEvents TXT_MinimumPressureLimit As TextBox
-    Public WithEvents CMB_PressureLimitUnits As SelteVel
+    Public WithEvents CMB_PressureLimitUnits As UnitComboBox
     Public WithEvents LBL_MaximumPressureLimit As Label
     Public WithEvents LBL_MinimumPressureLimit As Label
     Public WithEvents FRM_GlobalPressureLimits As GroupBox
@@ -43,7 +43,7 @@ Partial Class AS_SolutionMethodUC
     Public WithEvents LBL_PressureRelaxation As Label
     Public WithEvents LBL_FlowRelaxation As Label
     Public WithEvents FRM_Relax As GroupBox
-    Public WithEvents CMB_TemperatureLimitUnits As SelteVel
+    Public WithEvents CMB_TemperatureLimitUnits As UnitComboBox
     Public WithEvents TXT_MinimumTemperatureLimit As TextBox
     Public WithEvents TXT_MaximumTemperatureLimit As TextBox
     Public WithEvents LBL_MinimumTemperatureLimit As Label

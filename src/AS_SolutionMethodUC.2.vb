@@ -15,7 +15,7 @@ Partial Friend Class AS_SolutionMethodUC
     Inherits System.Windows.Forms.UserControl
 
     Public WithEvents LBL_AdvParams As System.Windows.Forms.Label
-    Public WithEvents GRD_AdvancedParams As DradaVan
+    Public WithEvents GRD_AdvancedParams As RENVEVIAGrid
     Public WithEvents BTN_AdvUserDefault As System.Windows.Forms.Button
     Public WithEvents LBL_NumericalInfo As System.Windows.Forms.Label
     Public WithEvents BTN_AdvSetAsDefault As System.Windows.Forms.Button

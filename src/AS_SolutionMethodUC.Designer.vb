@@ -23,8 +23,8 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents CHK_UseLumpedMethodFirst As System.Windows.Forms.CheckBox
     Public WithEvents CHK_AllowIsothermalPipeOverride As System.Windows.Forms.CheckBox
     Public WithEvents TXT_IsothermalTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_IsothermalTemperatureUnits As SelteVel
-    Public WithEvents CMB_LengthUnits As SelteVel
+    Public WithEvents CMB_IsothermalTemperatureUnits As UnitComboBox
+    Public WithEvents CMB_LengthUnits As UnitComboBox
     Public WithEvents OPT_IncrementType_Length As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncrementType_NumSegment As System.Windows.Forms.RadioButton
     Public WithEvents TXT_LengthSegments As System.Windows.Forms.TextBox
@@ -38,7 +38,7 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents OPT_EnthalpyToleranceType_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnthalpyToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Enthalpy_Tolerance_Relative As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Enthalpy_AbsToleranceUnits As SelteVel
+    Public WithEvents CMB_Enthalpy_AbsToleranceUnits As UnitComboBox
     Public WithEvents OPT_EnthalpyToleranceType_Either As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnthalpyToleranceType_Both As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Enthalpy_Tolerance_Absolute As System.Windows.Forms.TextBox
@@ -60,7 +60,7 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents TXT_Flowrate_Tolerance_Absolute As System.Windows.Forms.TextBox
     Public WithEvents OPT_FlowToleranceType_Both As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowToleranceType_Either As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_Flowrate_AbsToleranceUnits As SelteVel
+    Public WithEvents CMB_Flowrate_AbsToleranceUnits As UnitComboBox
     Public WithEvents TXT_Flowrate_Tolerance_Relative As System.Windows.Forms.TextBox
     Public WithEvents OPT_FlowToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowToleranceType_Absolute As System.Windows.Forms.RadioButton
@@ -69,6 +69,6 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents Label7 As System.Windows.Forms.Label
     Public WithEvents FRM_Flowrate As System.Windows.Forms.GroupBox
     Public WithEvents CHK_UseExhaustivePressureTolerance As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Pressure_AbsToleranceUnits As SelteVel
+    Public WithEvents CMB_Pressure_AbsToleranceUnits As UnitComboBox
     Public WithEvents TXT_Pressure_Tolerance_Relative As System.Windows.Forms.TextBox
 End Class

@@ -33,7 +33,7 @@ Partial Class AS_ThermalLinkUC
         Me.OPT_On = New System.Windows.Forms.RadioButton
         Me.OPT_Mode_Ignore = New System.Windows.Forms.RadioButton
         Me.TT_WhyUndefined = New System.Windows.Forms.ToolTip(Me.components)
-        Me.GRD_Links = New DradaVan
+        Me.GRD_Links = New RENVEVIAGrid
         Me.LBL_CouldNotConnectToArrow = New System.Windows.Forms.Label
         Me.LBL_HeatRateImbalanceInfo = New System.Windows.Forms.Label
         Me.LBL_DirectUserToFathomUC = New System.Windows.Forms.Label
@@ -250,7 +250,7 @@ Partial Class AS_ThermalLinkUC
         Me.PerformLayout()
 
     End Sub
-    Public WithEvents GRD_Links As DradaVan = New DradaVan()
+    Public WithEvents GRD_Links As RENVEVIAGrid = New RENVEVIAGrid()
     Public WithEvents TXT_HeatRateTolerance As System.Windows.Forms.TextBox
     Public WithEvents LBL_HeatRateTolerance As System.Windows.Forms.Label
     Public WithEvents BTN_DeleteAllLinks As System.Windows.Forms.Button

@@ -569,19 +569,19 @@ Partial Public Class AS_ThermalLinkUC
 
     End Sub
 
-    Public Sub ShowCellUndefinedIcon(ByVal grid As DradaVan, ByVal row As Integer, ByVal column As Integer, Optional ByRef ToolTip As ToolTip = Nothing, Optional ByVal ToolTipMessage As String = "")
+    Public Sub ShowCellUndefinedIcon(ByVal grid As RENVEVIAGrid, ByVal row As Integer, ByVal column As Integer, Optional ByRef ToolTip As ToolTip = Nothing, Optional ByVal ToolTipMessage As String = "")
         If row > grid.Rows Then Exit Sub
         If column > grid.Cols Then Exit Sub
         grid.SetCellImage(row, column, My.Resources.aft16_AnalysisSetup_Undefined)
     End Sub
 
-    Public Sub HideCellUndefinedIcon(ByVal grid As DradaVan, ByVal row As Integer, ByVal column As Integer)
+    Public Sub HideCellUndefinedIcon(ByVal grid As RENVEVIAGrid, ByVal row As Integer, ByVal column As Integer)
         If row > grid.Rows Then Exit Sub
         If column > grid.Cols Then Exit Sub
         grid.SetCellImage(row, column, Nothing)
     End Sub
 
-    Public Sub HideAllCellUndefinedIcons(ByVal grid As DradaVan)
+    Public Sub HideAllCellUndefinedIcons(ByVal grid As RENVEVIAGrid)
         If grid Is Nothing Then Exit Sub
 
         For i As Integer = 1 To GRD_Links.Rows - 1
@@ -688,7 +688,7 @@ Partial Public Class AS_ThermalLinkUC
         If e.Row = 0 Or e.Col = grdVarColEnum.grdVarColFixed Then
             e.Cancel = True
         Else
-            With GRD_Links 'DradaVan
+            With GRD_Links 'RENVEVIAGrid
                 ' The list is cleared first, so a column with no case below never shows a stale
                 ' combo. It is rebuilt on every edit so it reflects the current junctions.
                 .ComboList = ""

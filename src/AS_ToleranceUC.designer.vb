@@ -24,7 +24,7 @@ Partial Class AS_ToleranceUC
     Public WithEvents OPT_EnthalpyToleranceType_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnthalpyToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Enthalpy_Tolerance_Relative As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Enthalpy_AbsToleranceUnits As SelteVel
+    Public WithEvents CMB_Enthalpy_AbsToleranceUnits As UnitComboBox
     Public WithEvents OPT_EnthalpyToleranceType_Either As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnthalpyToleranceType_Both As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Enthalpy_Tolerance_Absolute As System.Windows.Forms.TextBox
@@ -46,7 +46,7 @@ Partial Class AS_ToleranceUC
     Public WithEvents TXT_Flowrate_Tolerance_Absolute As System.Windows.Forms.TextBox
     Public WithEvents OPT_FlowToleranceType_Both As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowToleranceType_Either As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_Flowrate_AbsToleranceUnits As SelteVel
+    Public WithEvents CMB_Flowrate_AbsToleranceUnits As UnitComboBox
     Public WithEvents TXT_Flowrate_Tolerance_Relative As System.Windows.Forms.TextBox
     Public WithEvents OPT_FlowToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowToleranceType_Absolute As System.Windows.Forms.RadioButton
@@ -55,7 +55,7 @@ Partial Class AS_ToleranceUC
     Public WithEvents Label7 As Label
     Public WithEvents FRM_Flowrate As System.Windows.Forms.GroupBox
     Public WithEvents CHK_UseExhaustivePressureTolerance As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Pressure_AbsToleranceUnits As SelteVel
+    Public WithEvents CMB_Pressure_AbsToleranceUnits As UnitComboBox
     Public WithEvents TXT_Pressure_Tolerance_Relative As System.Windows.Forms.TextBox
     Public WithEvents OPT_PressureToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_PressureToleranceType_Absolute As System.Windows.Forms.RadioButton
@@ -98,7 +98,7 @@ Partial Class AS_ToleranceUC
         Me.OPT_EnthalpyToleranceType_Absolute = New System.Windows.Forms.RadioButton()
         Me.OPT_EnthalpyToleranceType_Relative = New System.Windows.Forms.RadioButton()
         Me.TXT_Enthalpy_Tolerance_Relative = New System.Windows.Forms.TextBox()
-        Me.CMB_Enthalpy_AbsToleranceUnits = New SelteVel()
+        Me.CMB_Enthalpy_AbsToleranceUnits = New UnitComboBox()
         Me.OPT_EnthalpyToleranceType_Either = New System.Windows.Forms.RadioButton()
         Me.OPT_EnthalpyToleranceType_Both = New System.Windows.Forms.RadioButton()
         Me.TXT_Enthalpy_Tolerance_Absolute = New System.Windows.Forms.TextBox()
@@ -120,7 +120,7 @@ Partial Class AS_ToleranceUC
         Me.TXT_Flowrate_Tolerance_Absolute = New System.Windows.Forms.TextBox()
         Me.OPT_FlowToleranceType_Both = New System.Windows.Forms.RadioButton()
         Me.OPT_FlowToleranceType_Either = New System.Windows.Forms.RadioButton()
-        Me.CMB_Flowrate_AbsToleranceUnits = New SelteVel()
+        Me.CMB_Flowrate_AbsToleranceUnits = New UnitComboBox()
         Me.TXT_Flowrate_Tolerance_Relative = New System.Windows.Forms.TextBox()
         Me.OPT_FlowToleranceType_Relative = New System.Windows.Forms.RadioButton()
         Me.OPT_FlowToleranceType_Absolute = New System.Windows.Forms.RadioButton()
@@ -129,7 +129,7 @@ Partial Class AS_ToleranceUC
         Me.Label7 = New System.Windows.Forms.Label()
         Me.FRM_Pressure = New System.Windows.Forms.GroupBox()
         Me.CHK_UseExhaustivePressureTolerance = New System.Windows.Forms.CheckBox()
-        Me.CMB_Pressure_AbsToleranceUnits = New SelteVel()
+        Me.CMB_Pressure_AbsToleranceUnits = New UnitComboBox()
         Me.TXT_Pressure_Tolerance_Relative = New System.Windows.Forms.TextBox()
         Me.OPT_PressureToleranceType_Relative = New System.Windows.Forms.RadioButton()
         Me.OPT_PressureToleranceType_Absolute = New System.Windows.Forms.RadioButton()

@@ -28,11 +28,11 @@ Partial Class AS_TransientDurationUC_Fathom
     Public WithEvents LBL_OutFileFrequency As System.Windows.Forms.Label
     Public WithEvents FRM_TimeOutput As System.Windows.Forms.Panel
     Public WithEvents BTN_Help As System.Windows.Forms.Button
-    Public WithEvents CMB_TimeUnits As SelteVel
+    Public WithEvents CMB_TimeUnits As UnitComboBox
     Public WithEvents TXT_StopTime As System.Windows.Forms.TextBox
     Public WithEvents TXT_StartTime As System.Windows.Forms.TextBox
     Public WithEvents TXT_TimeStepSize As System.Windows.Forms.TextBox
-    Public WithEvents CMB_TimeStepUnits As SelteVel
+    Public WithEvents CMB_TimeStepUnits As UnitComboBox
     Public WithEvents LBL_TotalTimeStepsHeader As System.Windows.Forms.Label
     Public WithEvents LBL_TotalTimeSteps As System.Windows.Forms.Label
     Public WithEvents LBL_TimeStepSizeHeader As System.Windows.Forms.Label
@@ -43,7 +43,7 @@ Partial Class AS_TransientDurationUC_Fathom
     Public WithEvents OPT_FiniteDifference_Forward As System.Windows.Forms.RadioButton
     Public WithEvents TXT_MaxIterations As System.Windows.Forms.TextBox
     Public WithEvents BTN_Defaults As System.Windows.Forms.Button
-    Public WithEvents CMB_AbsoluteToleranceUnits As SelteVel
+    Public WithEvents CMB_AbsoluteToleranceUnits As UnitComboBox
     Public WithEvents TXT_AbsoluteTolerance As System.Windows.Forms.TextBox
     Public WithEvents TXT_RelativeTolerance As System.Windows.Forms.TextBox
     Public WithEvents TXT_Relaxation As System.Windows.Forms.TextBox
@@ -66,11 +66,11 @@ Partial Class AS_TransientDurationUC_Fathom
         Me.OPT_OutFileFrequency_Intermediate = New System.Windows.Forms.RadioButton()
         Me.LBL_OutFileFrequency = New System.Windows.Forms.Label()
         Me.FRM_Time = New System.Windows.Forms.Panel()
-        Me.CMB_TimeUnits = New CodeBase.SelteVel()
+        Me.CMB_TimeUnits = New CodeBase.UnitComboBox()
         Me.TXT_StopTime = New System.Windows.Forms.TextBox()
         Me.TXT_StartTime = New System.Windows.Forms.TextBox()
         Me.TXT_TimeStepSize = New System.Windows.Forms.TextBox()
-        Me.CMB_TimeStepUnits = New CodeBase.SelteVel()
+        Me.CMB_TimeStepUnits = New CodeBase.UnitComboBox()
         Me.LBL_TotalTimeStepsHeader = New System.Windows.Forms.Label()
         Me.LBL_TotalTimeSteps = New System.Windows.Forms.Label()
         Me.LBL_TimeStepSizeHeader = New System.Windows.Forms.Label()
@@ -82,7 +82,7 @@ Partial Class AS_TransientDurationUC_Fathom
         Me.FRM_Tolerance = New System.Windows.Forms.GroupBox()
         Me.TXT_MaxIterations = New System.Windows.Forms.TextBox()
         Me.BTN_Defaults = New System.Windows.Forms.Button()
-        Me.CMB_AbsoluteToleranceUnits = New CodeBase.SelteVel()
+        Me.CMB_AbsoluteToleranceUnits = New CodeBase.UnitComboBox()
         Me.TXT_AbsoluteTolerance = New System.Windows.Forms.TextBox()
         Me.TXT_RelativeTolerance = New System.Windows.Forms.TextBox()
         Me.TXT_Relaxation = New System.Windows.Forms.TextBox()

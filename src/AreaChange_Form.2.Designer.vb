@@ -10,8 +10,8 @@ Partial Class AreaChange_Form
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
 
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.SelteVel
-    Public WithEvents CMB_InitialPressureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.UnitComboBox
+    Public WithEvents CMB_InitialPressureUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
     Public WithEvents OPT_InitialPressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialHead As System.Windows.Forms.RadioButton

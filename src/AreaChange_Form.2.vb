@@ -114,7 +114,7 @@ Partial Friend Class AreaChange_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
@@ -126,13 +126,13 @@ Partial Friend Class AreaChange_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -281,7 +281,7 @@ Partial Friend Class AreaChange_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get

@@ -24,7 +24,7 @@ Partial Class AreaChange_Form
     End Sub
 
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -44,11 +44,11 @@ Partial Class AreaChange_Form
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
     Public WithEvents CMB_SameAs As RENVEVIAComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As UnitComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As UnitComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Type_User As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Type_Abrupt As System.Windows.Forms.RadioButton

@@ -148,7 +148,7 @@ Partial Friend Class AssignedFlow_Form
     End Property
 
 
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -161,13 +161,13 @@ Partial Friend Class AssignedFlow_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -330,7 +330,7 @@ Partial Friend Class AssignedFlow_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return Nothing
         End Get
@@ -497,7 +497,7 @@ Partial Friend Class AssignedFlow_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits_FirstEvent
         End Get
@@ -587,7 +587,7 @@ Partial Friend Class AssignedFlow_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get

@@ -3,7 +3,7 @@ Partial Class AssignedFlow_Form
 
 #Region "Variable Set"
     Public WithEvents CHK_Periodic As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_AmplitudeUnits As SelteVel
+    Public WithEvents CMB_AmplitudeUnits As UnitComboBox
     Public WithEvents TXT_Amplitude As System.Windows.Forms.TextBox
     Public WithEvents TXT_Frequency As System.Windows.Forms.TextBox
     Public WithEvents CHK_ChoppedSine As System.Windows.Forms.CheckBox
@@ -14,7 +14,7 @@ Partial Class AssignedFlow_Form
     Public WithEvents TAB_Transient As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_ReferencePressure As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ReferencePressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ReferencePressureUnits As SelteVel
+    Public WithEvents CMB_ReferencePressureUnits As UnitComboBox
     Public WithEvents OPT_ReferencePressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ReferencePressure_Head As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ReferencePressure As System.Windows.Forms.GroupBox
@@ -27,9 +27,9 @@ Partial Class AssignedFlow_Form
     Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
     Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton

@@ -60,17 +60,17 @@ Partial Class AssignedFlow_Form
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
     Public WithEvents CMB_FlowTypeSlurry As RENVEVIAComboBox
     Public WithEvents CMB_Fluid As RENVEVIAComboBox
-    Public WithEvents CMB_TemperatureUnits As SelteVel
+    Public WithEvents CMB_TemperatureUnits As UnitComboBox
     Public WithEvents TXT_Temperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_Temperature As System.Windows.Forms.Label
     Public WithEvents LBL_Static As System.Windows.Forms.Label
     Public WithEvents TXT_Flow As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowUnits As SelteVel
+    Public WithEvents CMB_FlowUnits As UnitComboBox
     Public WithEvents OPT_Flow_Mass As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Flow_Volumetric As System.Windows.Forms.RadioButton
     Public WithEvents LBL_Fluid As System.Windows.Forms.Label

@@ -4,7 +4,7 @@ Partial Class AssignedPressure_Form
     Public WithEvents OPT_StartTransient_Single As RadioButton
     Public WithEvents OPT_StartTransient_DualSequential As RadioButton
     Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_FirstEvent As UnitComboBox
     Public WithEvents TXT_EventValue_FirstEvent As TextBox
     Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
@@ -24,7 +24,7 @@ Partial Class AssignedPressure_Form
     Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_SecondEvent As TextBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_SecondEvent As UnitComboBox
     Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_SecondEvent As Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As Label

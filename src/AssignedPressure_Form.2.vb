@@ -15,9 +15,9 @@ Partial Class AssignedPressure_Form
     Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
     Public WithEvents FRM_FillingDrainingVentProperties As System.Windows.Forms.GroupBox
     Public WithEvents TXT_FillingDrainingGasCdA As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FillingDrainingGasCdAUnits As SelteVel
+    Public WithEvents CMB_FillingDrainingGasCdAUnits As UnitComboBox
     Public WithEvents TXT_FillingDrainingGasTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As SelteVel
+    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As UnitComboBox
 
 #Region " Windows Form Designer generated code "
 
@@ -128,7 +128,7 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -144,13 +144,13 @@ Partial Class AssignedPressure_Form
     ''' Initial pressure and temperature controls are not on this form, so the units combos, labels,
     ''' text boxes and head/pressure options all return Nothing.
     ''' </summary>
-    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return Nothing
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return Nothing
         End Get
@@ -320,7 +320,7 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return Nothing
         End Get
@@ -503,7 +503,7 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits_FirstEvent
         End Get
@@ -598,7 +598,7 @@ Partial Class AssignedPressure_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get

@@ -9,7 +9,7 @@ Partial Class AssignedPressure_Form
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Transient As RENVEVIATabPage
     Public WithEvents TXT_CdA As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CdAUnits As SelteVel
+    Public WithEvents CMB_CdAUnits As UnitComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
     Public WithEvents CMB_IconSize As RENVEVIAComboBox

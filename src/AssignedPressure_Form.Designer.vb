@@ -54,15 +54,15 @@ Partial Class AssignedPressure_Form
     Public WithEvents BTN_Help As Button
     Public WithEvents TXT_JctNumber As TextBox
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_Elevation As TextBox
     Public WithEvents FRM_Elevation As GroupBox
     Public WithEvents CHK_BalanceConcentration As CheckBox
     Public WithEvents CHK_BalanceEnergy As CheckBox
     Public WithEvents CMB_Fluid As RENVEVIAComboBox
     Public WithEvents TXT_Temperature As TextBox
-    Public WithEvents CMB_TemperatureUnits As SelteVel
-    Public WithEvents CMB_PressureUnits As SelteVel
+    Public WithEvents CMB_TemperatureUnits As UnitComboBox
+    Public WithEvents CMB_PressureUnits As UnitComboBox
     Public WithEvents TXT_Pressure As TextBox
     Public WithEvents OPT_Stagnation_Stagnation As RadioButton
     Public WithEvents OPT_Stagnation_Static As RadioButton
@@ -72,7 +72,7 @@ Partial Class AssignedPressure_Form
     Public WithEvents FRM_Pressure As GroupBox
     Public WithEvents _FRM_TabFolder_0 As Panel
     Public WithEvents TAB_PressureModel As RENVEVIATabPage
-    Public WithEvents CMB_ElevDeltaUnits As SelteVel
+    Public WithEvents CMB_ElevDeltaUnits As UnitComboBox
     Public WithEvents BTN_MakePipesSame As Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_1 As Panel
@@ -81,7 +81,7 @@ Partial Class AssignedPressure_Form
     Public WithEvents CHK_ChoppedSine As CheckBox
     Public WithEvents TXT_Frequency As TextBox
     Public WithEvents TXT_Amplitude As TextBox
-    Public WithEvents CMB_AmplitudeUnits As SelteVel
+    Public WithEvents CMB_AmplitudeUnits As UnitComboBox
     Public WithEvents LBL_Frequency As Label
     Public WithEvents LBL_Amplitude As Label
     Public WithEvents FRM_Periodic As GroupBox

@@ -189,7 +189,7 @@ Partial Friend Class AssignedPressure_Form
             cTXT_FillingDrainingGasCdA = TXT_FillingDrainingGasCdA
         End Get
     End Property
-    Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits() As SelteVel Implements Junction_Mod.iFillingDraining.cCMB_FillingDrainingGasCdAUnits
+    Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits() As UnitComboBox Implements Junction_Mod.iFillingDraining.cCMB_FillingDrainingGasCdAUnits
         Get
             cCMB_FillingDrainingGasCdAUnits = CMB_FillingDrainingGasCdAUnits
         End Get
@@ -199,7 +199,7 @@ Partial Friend Class AssignedPressure_Form
             cTXT_FillingDrainingGasTemperature = TXT_FillingDrainingGasTemperature
         End Get
     End Property
-    Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits() As SelteVel Implements Junction_Mod.iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
+    Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits() As UnitComboBox Implements Junction_Mod.iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
         Get
             cCMB_FillingDrainingGasTemperatureUnits = CMB_FillingDrainingGasTemperatureUnits
         End Get

@@ -100,8 +100,8 @@ Partial Class BatchManager_Form
         Me.CMB_ValveJctToVary_4 = New RENVEVIAComboBox()
         Me.CMB_ValveJctToVary_3 = New RENVEVIAComboBox()
         Me.CMB_ValveJctToVary_2 = New RENVEVIAComboBox()
-        Me.CMB_ValveFlowAreaUnits = New SelteVel()
-        Me.CMB_ValveSteadyStateFlowUnits = New SelteVel()
+        Me.CMB_ValveFlowAreaUnits = New UnitComboBox()
+        Me.CMB_ValveSteadyStateFlowUnits = New UnitComboBox()
         Me.CMB_ValveJctToVary_1 = New RENVEVIAComboBox()
         Me.LST_Files = New RENVEVIAListBox()
         Me.CHK_SilentRun = New System.Windows.Forms.CheckBox()
@@ -1174,9 +1174,9 @@ Partial Class BatchManager_Form
     Friend WithEvents LBL_ValveMinimumCycleTime As System.Windows.Forms.Label
     Friend WithEvents LBL_ValveSteadyStateFlow As System.Windows.Forms.Label
     Friend WithEvents TXT_ValveSteadyStateFlow As System.Windows.Forms.TextBox
-    Friend WithEvents CMB_ValveSteadyStateFlowUnits As SelteVel
+    Friend WithEvents CMB_ValveSteadyStateFlowUnits As UnitComboBox
     Friend WithEvents LBL_ValveFlowArea As System.Windows.Forms.Label
-    Friend WithEvents CMB_ValveFlowAreaUnits As SelteVel
+    Friend WithEvents CMB_ValveFlowAreaUnits As UnitComboBox
     Friend WithEvents TXT_ValveFlowArea As System.Windows.Forms.TextBox
     Friend WithEvents TXT_ValvePerformanceStartTime As System.Windows.Forms.TextBox
     Friend WithEvents LBL_ValvePerformanceStartTime As System.Windows.Forms.Label

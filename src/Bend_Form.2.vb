@@ -28,7 +28,7 @@ Partial Friend Class Bend_Form
 
     Public WithEvents BTN_EquivalentLengthInfo As Button
     Public WithEvents CMB_EquivalentLength As RENVEVIAComboBox
-    Public WithEvents CMB_EquivLengthUnits As SelteVel
+    Public WithEvents CMB_EquivLengthUnits As UnitComboBox
 
     Private Property IsLoadingUnits As Boolean
 
@@ -127,7 +127,7 @@ Partial Friend Class Bend_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -139,13 +139,13 @@ Partial Friend Class Bend_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -294,7 +294,7 @@ Partial Friend Class Bend_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -348,11 +348,11 @@ Partial Friend Class Bend_Form
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits() As SelteVel Implements Junction_Mod.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits() As UnitComboBox Implements Junction_Mod.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return CMB_MultiplierDiameterUnits
         End Get
-        Set(ByVal value As SelteVel)
+        Set(ByVal value As UnitComboBox)
             ' The field is WithEvents, so assigning a new control moves this form's Handles
             ' bindings to it.
             CMB_MultiplierDiameterUnits = value

@@ -25,7 +25,7 @@ Partial Class Bend_Form
     End Sub
 
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As CodeBase.SelteVel
+    Public WithEvents CMB_ElevationUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -44,19 +44,19 @@ Partial Class Bend_Form
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
     Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.SelteVel
+    Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
     Public WithEvents TAB_CurveTab As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Curve As CodeBase.RENVEVIATab
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox

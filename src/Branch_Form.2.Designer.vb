@@ -11,7 +11,7 @@ Partial Class Branch_Form
     Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_FirstEvent As UnitComboBox
     Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
@@ -21,7 +21,7 @@ Partial Class Branch_Form
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
     Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_SecondEvent As UnitComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
     Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
@@ -55,7 +55,7 @@ Partial Class Branch_Form
     Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
 End Class

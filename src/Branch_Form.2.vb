@@ -107,7 +107,7 @@ Partial Friend Class Branch_Form
             Return New CheckBox()
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -117,12 +117,12 @@ Partial Friend Class Branch_Form
             Return CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -280,9 +280,9 @@ Partial Friend Class Branch_Form
             Return New TextBox()
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            Return New SelteVel()
+            Return New UnitComboBox()
         End Get
     End Property
     Public ReadOnly Property cTXT_BaseArea As TextBox Implements iCommonJunctionForm.cTXT_BaseArea
@@ -439,7 +439,7 @@ Partial Friend Class Branch_Form
             Return TXT_EventValue_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits_FirstEvent
         End Get
@@ -517,7 +517,7 @@ Partial Friend Class Branch_Form
             Return TXT_EventValue_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get

@@ -13,10 +13,10 @@ Partial Class Branch_Form
     Public WithEvents CHK_ImposedFlow As System.Windows.Forms.CheckBox
     Public WithEvents OPT_Flow_Volumetric As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Flow_Mass As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_FlowUnits As CodeBase.SelteVel
+    Public WithEvents CMB_FlowUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_Flow As System.Windows.Forms.TextBox
     Public WithEvents TXT_BoundaryTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BoundaryTemperatureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_BoundaryTemperatureUnits As CodeBase.UnitComboBox
     Public WithEvents CMB_Fluid As CodeBase.RENVEVIAComboBox
     Public WithEvents OPT_Temperature_Enthalpy As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Temperature_Temperature As System.Windows.Forms.RadioButton

@@ -52,10 +52,10 @@ Partial Class Branch_Form
         Public WithEvents BTN_Help As System.Windows.Forms.Button
         Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
         Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
-        Public WithEvents CMB_ElevationUnits As CodeBase.SelteVel
+        Public WithEvents CMB_ElevationUnits As CodeBase.UnitComboBox
         Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
         Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_ElevDeltaUnits As CodeBase.SelteVel
+    Public WithEvents CMB_ElevDeltaUnits As CodeBase.UnitComboBox
     Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
     Public WithEvents GRD_PipeData As Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel

@@ -6,19 +6,19 @@ Partial Class CheckValveForceBalance_Form
 
 #Region "Controls"
     Public WithEvents OPT_FluidMass_None As RadioButton
-    Public WithEvents CMB_FluidMass_UserUnits As SelteVel
+    Public WithEvents CMB_FluidMass_UserUnits As UnitComboBox
     Public WithEvents TXT_FluidMass_User As Global.System.Windows.Forms.TextBox
     Public WithEvents OPT_FluidMass_User As RadioButton
     Public WithEvents OPT_FluidMass_Calculated As RadioButton
     Public WithEvents TXT_Counterweight_CG As Global.System.Windows.Forms.TextBox
     Public WithEvents LBL_Counterweight_CG As Label
     Public WithEvents TXT_Counterweight_LeverWeight As Global.System.Windows.Forms.TextBox
-    Public WithEvents CMB_Counterweight_CGUnits As SelteVel
-    Public WithEvents CMB_Counterweight_WeightUnits As SelteVel
+    Public WithEvents CMB_Counterweight_CGUnits As UnitComboBox
+    Public WithEvents CMB_Counterweight_WeightUnits As UnitComboBox
     Public WithEvents LBL_Counterweight_LeverWeight As Label
     Public WithEvents LBL_Counterweight_LeverInertia As Label
     Public WithEvents TXT_Counterweight_LeverInertia As Global.System.Windows.Forms.TextBox
-    Public WithEvents CMB_Counterweight_InertiaUnits As SelteVel
+    Public WithEvents CMB_Counterweight_InertiaUnits As UnitComboBox
     Public WithEvents LBL_Counterweight_AngleUnits As Label
     Public WithEvents LBL_Counterweight_LeverAngle As Label
     Public WithEvents TXT_Counterweight_LeverAngle As Global.System.Windows.Forms.TextBox

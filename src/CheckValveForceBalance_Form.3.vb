@@ -12,8 +12,8 @@ Partial Public Class CheckValveForceBalance_Form
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents LBL_ValveClosedTorque As System.Windows.Forms.Label
     Public WithEvents TXT_SpringConstant As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ValveClosedTorqueUnits As CodeBase.SelteVel
-    Public WithEvents CMB_SpringConstantUnits As CodeBase.SelteVel
+    Public WithEvents CMB_ValveClosedTorqueUnits As CodeBase.UnitComboBox
+    Public WithEvents CMB_SpringConstantUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_ValveClosedTorque As System.Windows.Forms.TextBox
     Public WithEvents FRM_ValveCvData As System.Windows.Forms.GroupBox
     Public WithEvents GRD_CvVsTheta As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -35,7 +35,7 @@ Partial Public Class CheckValveForceBalance_Form
     Public WithEvents TXT_DiskInertia As System.Windows.Forms.TextBox
     Public WithEvents BTN_Help_SwingCheckInertia As System.Windows.Forms.Button
     Public WithEvents LBL_DiskInertia As System.Windows.Forms.Label
-    Public WithEvents CMB_DiskInertiaUnits As CodeBase.SelteVel
+    Public WithEvents CMB_DiskInertiaUnits As CodeBase.UnitComboBox
 
 #Region " Form Control Button Events "
 

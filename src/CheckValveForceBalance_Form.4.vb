@@ -7,7 +7,7 @@ Imports DevExpress.XtraCharts
 Partial Public Class CheckValveForceBalance_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_LengthToCGUnits As SelteVel
+    Public WithEvents CMB_LengthToCGUnits As UnitComboBox
 
     Private Sub BTN_ShowCVThetaGraph_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Indexed by grid column, so only elements 2 and 3 are used.

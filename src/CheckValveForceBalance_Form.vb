@@ -32,8 +32,8 @@ Partial Public Class CheckValveForceBalance_Form
     Friend WithEvents LBL_SpringConstant As System.Windows.Forms.Label
     Friend WithEvents BTN_ShowCVThetaGraph As System.Windows.Forms.Button
     Friend WithEvents FRM_SwingCheck_Model As System.Windows.Forms.GroupBox
-    Friend WithEvents CMB_DiskAreaUnits As SelteVel
-    Friend WithEvents CMB_DiskWeightUnits As SelteVel
+    Friend WithEvents CMB_DiskAreaUnits As UnitComboBox
+    Friend WithEvents CMB_DiskWeightUnits As UnitComboBox
     Friend WithEvents OPT_ValveOrientation_Vertical As System.Windows.Forms.RadioButton
     Friend WithEvents CMB_ValveOrientationAngle As System.Windows.Forms.ComboBox
     Friend WithEvents PIC_ValveOrientationAngle As System.Windows.Forms.PictureBox

@@ -47,7 +47,7 @@ Partial Class CheckValve_Form
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -67,15 +67,15 @@ Partial Class CheckValve_Form
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents TXT_CloseVelocity As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CloseVelocityUnits As SelteVel
+    Public WithEvents CMB_CloseVelocityUnits As UnitComboBox
     Public WithEvents FRM_CloseVelocity As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As UnitComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents FRM_RestrictedArea As Windows.Forms.GroupBox
     Public WithEvents TXT_FD As System.Windows.Forms.TextBox
     Public WithEvents TXT_FL As System.Windows.Forms.TextBox
     Public WithEvents TXT_xt As System.Windows.Forms.TextBox
-    Public WithEvents CMB_IDUnits As SelteVel
+    Public WithEvents CMB_IDUnits As UnitComboBox
     Public WithEvents TXT_ID As System.Windows.Forms.TextBox
     Public WithEvents BTN_IDInfo As Windows.Forms.Button
     Public WithEvents BTN_FDInfo As Windows.Forms.Button
@@ -83,12 +83,12 @@ Partial Class CheckValve_Form
     Public WithEvents BTN_CVGuide As Windows.Forms.Button
     Public WithEvents OPT_DeltaPressureType_Head As Windows.Forms.RadioButton
     Public WithEvents OPT_DeltaPressureType_Pressure As Windows.Forms.RadioButton
-    Public WithEvents CMB_DeltaPressureUnits As SelteVel
+    Public WithEvents CMB_DeltaPressureUnits As UnitComboBox
     Public WithEvents TXT_DeltaPressure As Windows.Forms.TextBox
     Public WithEvents LBL_DeltaPressure As Windows.Forms.Label
     Public WithEvents FRM_DeltaPressure As Windows.Forms.GroupBox
     Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents TXT_UserBaseArea As Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As UnitComboBox
     Public WithEvents FRM_BaseAreaType As Windows.Forms.GroupBox
 End Class

@@ -53,26 +53,26 @@ Partial Friend Class CheckValve_Form
 
 #Region "   Inertia and Swing Check Model Data   "
     Public WithEvents TXT_FullyClosedAngle As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SpringConstantUnits As SelteVel
+    Public WithEvents CMB_SpringConstantUnits As UnitComboBox
     Public WithEvents LBL_FullyClosedAngle As System.Windows.Forms.Label
     Public WithEvents LBL_SpringConstant As System.Windows.Forms.Label
     Public WithEvents TXT_FullyOpenAngle As System.Windows.Forms.TextBox
     Public WithEvents TXT_SpringConstant As System.Windows.Forms.TextBox
     Public WithEvents TXT_ValveClosedTorque As System.Windows.Forms.TextBox
     Public WithEvents LBL_ValveClosedTorque As System.Windows.Forms.Label
-    Public WithEvents CMB_DiskInertiaUnits As SelteVel
-    Public WithEvents CMB_DiskAreaUnits As SelteVel
+    Public WithEvents CMB_DiskInertiaUnits As UnitComboBox
+    Public WithEvents CMB_DiskAreaUnits As UnitComboBox
     Public WithEvents LBL_DiskInertia As System.Windows.Forms.Label
-    Public WithEvents CMB_LengthToCGUnits As SelteVel
+    Public WithEvents CMB_LengthToCGUnits As UnitComboBox
     Public WithEvents TXT_DiskInertia As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DiskWeightUnits As SelteVel
+    Public WithEvents CMB_DiskWeightUnits As UnitComboBox
     Public WithEvents TXT_DiskArea As System.Windows.Forms.TextBox
     Public WithEvents LBL_DiskArea As System.Windows.Forms.Label
     Public WithEvents TXT_DiskWeight As System.Windows.Forms.TextBox
     Public WithEvents TXT_LengthToCG As System.Windows.Forms.TextBox
     Public WithEvents LBL_DiskWeight As System.Windows.Forms.Label
     Public WithEvents LBL_LengthToCG As System.Windows.Forms.Label
-    Public WithEvents CMB_ValveClosedTorqueUnits As SelteVel
+    Public WithEvents CMB_ValveClosedTorqueUnits As UnitComboBox
     Public WithEvents FRM_ValveCvData As GroupBox
     Public WithEvents BTN_ShowCVThetaGraph As Button
     Public WithEvents PIC_CvThetaButton As PictureBox

@@ -100,7 +100,7 @@ Partial Friend Class CheckValve_Form
             Return CHK_ElevationSame
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -110,12 +110,12 @@ Partial Friend Class CheckValve_Form
             Return CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -236,7 +236,7 @@ Partial Friend Class CheckValve_Form
             Return TXT_UserBaseArea
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -329,11 +329,11 @@ Partial Friend Class CheckValve_Form
     ''' <summary>
     ''' The setter replaces a WithEvents field, so the form's handlers follow the new combo box.
     ''' </summary>
-    Public Property cCMB_MultiplierDiameterUnits() As SelteVel Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits() As UnitComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return CMB_MultiplierDiameterUnits
         End Get
-        Set(ByVal value As SelteVel)
+        Set(ByVal value As UnitComboBox)
             CMB_MultiplierDiameterUnits = value
         End Set
     End Property

@@ -9,8 +9,8 @@ Partial Friend Class CheckValve_Form
     Implements iCommonJunctionForm, iSpecWinCurveData, iSpecWinOptimization
 
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
     Public WithEvents CMB_IconSize As RENVEVIAComboBox

@@ -11,7 +11,7 @@ Partial Class CheckValve_Form
     Public WithEvents LBL_MultiplierDiameterUnits As Label
     Public WithEvents LBL_OptionalColor As Label
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents CMB_MultiplierDiameterUnits As UnitComboBox
     Public WithEvents TXT_Check As TextBox
     Public WithEvents BTN_ScaleMultiplier As Button
     Public WithEvents BTN_GetNominalID As Button

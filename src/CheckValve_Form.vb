@@ -83,7 +83,7 @@ Partial Class CheckValve_Form
     Friend WithEvents PIC_DynamicPerf As System.Windows.Forms.PictureBox
     Friend WithEvents FRM_PipeSlope As System.Windows.Forms.GroupBox
     ''' <summary>
-    ''' A plain Windows Forms ComboBox, unlike the AFTComboBox and SelteVel fields, so only
+    ''' A plain Windows Forms ComboBox, unlike the AFTComboBox and UnitComboBox fields, so only
     ''' ComboBox members are available through this field's type.
     ''' </summary>
     Friend WithEvents CMB_ValveOrientationAngle As System.Windows.Forms.ComboBox

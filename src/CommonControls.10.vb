@@ -50,7 +50,7 @@ Partial Module CommonControls
                 TypeOf c Is System.Windows.Forms.ToolStrip, _
                 TypeOf c Is DevExpress.XtraTreeList.TreeList, _
                 TypeOf c Is TableLayoutPanel, _
-                TypeOf c Is DradaVan, _
+                TypeOf c Is RENVEVIAGrid, _
                 TypeOf c Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
                ' Scale factor is 96 / DPI, so fonts shrink above 96 DPI. Example: 9 pt at 144 DPI
                ' gives 9 * 96 / 144 = 6 pt, which the floor below raises to 6.5. The new font
@@ -85,12 +85,12 @@ Partial Module CommonControls
             ' Grids take the MDI form's font here. If SetFonts runs before this, its DPI scaling
             ' of the grid font is replaced.
             DirectCast(SourceControl, C1.Win.C1FlexGrid.Classic.C1FlexGridClassic).Font = FORMMDI.Font
-         ElseIf TypeOf SourceControl Is DradaVan Then
-            DirectCast(SourceControl, DradaVan).VisualStyle = FORMMenus.GridStyle
-            DirectCast(SourceControl, DradaVan).AllowSorting = C1.Win.C1FlexGrid.AllowSortingEnum.None
-            DirectCast(SourceControl, DradaVan).EditOptions = C1.Win.C1FlexGrid.EditFlags.None
-            DirectCast(SourceControl, DradaVan).TabBehavior = C1.Win.C1FlexGrid.Classic.TabBehaviorSettings.NextCell
-            DirectCast(SourceControl, DradaVan).AllowDragging = C1.Win.C1FlexGrid.AllowDraggingEnum.None
+         ElseIf TypeOf SourceControl Is RENVEVIAGrid Then
+            DirectCast(SourceControl, RENVEVIAGrid).VisualStyle = FORMMenus.GridStyle
+            DirectCast(SourceControl, RENVEVIAGrid).AllowSorting = C1.Win.C1FlexGrid.AllowSortingEnum.None
+            DirectCast(SourceControl, RENVEVIAGrid).EditOptions = C1.Win.C1FlexGrid.EditFlags.None
+            DirectCast(SourceControl, RENVEVIAGrid).TabBehavior = C1.Win.C1FlexGrid.Classic.TabBehaviorSettings.NextCell
+            DirectCast(SourceControl, RENVEVIAGrid).AllowDragging = C1.Win.C1FlexGrid.AllowDraggingEnum.None
             DirectCast(SourceControl, C1.Win.C1FlexGrid.Classic.C1FlexGridClassic).Font = FORMMDI.Font
          ElseIf TypeOf SourceControl Is System.Windows.Forms.Form Then
             AddOrRemoveControlBox(SourceControl, False)
@@ -154,13 +154,13 @@ Partial Module CommonControls
    Friend Sub SetGridTextColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellcolor As Drawing.Color, ByVal row As Integer, ByVal col As Integer)
       ' Any exception is swallowed, so an out-of-range row or column changes nothing.
       Try
-         ' DradaVan keeps its cell attributes in the Custom cell data. Other grids use the
+         ' RENVEVIAGrid keeps its cell attributes in the Custom cell data. Other grids use the
          ' grid's own cell properties.
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
                ' Read-modify-write: fields not changed here keep whatever the cell already held.
                ' The whole record is written back below.
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                cell.TextColor = cellcolor
                ' TextColorSet is True after a set and False after a clear, whatever the colour
                ' value.
@@ -181,9 +181,9 @@ Partial Module CommonControls
    Friend Function GetGridTextColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Drawing.Color
 
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                Return cell.TextColor
             End With
          Else
@@ -206,17 +206,17 @@ Partial Module CommonControls
 
    Friend Sub ClearGridTextColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer)
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
-               ' A cleared DradaVan cell keeps black as its stored text colour with
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
+               ' A cleared RENVEVIAGrid cell keeps black as its stored text colour with
                ' TextColorSet False.
                cell.TextColor = Color.Black
                cell.TextColorSet = False
                SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col) = cell
             End With
          Else
-            ' Grids other than DradaVan get an explicit black fore colour.
+            ' Grids other than RENVEVIAGrid get an explicit black fore colour.
             SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.ForeColor, row, col) = Color.Black
          End If
       Catch ex As Exception
@@ -239,10 +239,10 @@ Partial Module CommonControls
 
    Friend Sub SetGridHatchStyle(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef localstyle As System.Drawing.Drawing2D.HatchStyle, ByVal row As Integer, ByVal col As Integer)
       Try
-         ' Only DradaVan cells can hold hatching. Other grids are left unchanged.
-         If TypeOf SourceGrid Is DradaVan Then
+         ' Only RENVEVIAGrid cells can hold hatching. Other grids are left unchanged.
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                cell.HatchStyle = localstyle
                cell.UseHatchStyle = True
                SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col) = cell
@@ -255,15 +255,15 @@ Partial Module CommonControls
 
    Friend Function GetGridHatchStyle(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As System.Drawing.Drawing2D.HatchStyle
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                Return cell.HatchStyle
             End With
          End If
       Catch ex As Exception
       End Try
-      ' For grids other than DradaVan, or on any exception, this returns 0
+      ' For grids other than RENVEVIAGrid, or on any exception, this returns 0
       ' (HatchStyle.Horizontal). Callers cannot tell that from a stored Horizontal.
       Return Nothing
    End Function
@@ -282,9 +282,9 @@ Partial Module CommonControls
 
    Friend Sub SetGridHatchForeColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellcolor As Drawing.Color, ByVal row As Integer, ByVal col As Integer)
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                cell.HatchForeColor = cellcolor
                ' Setting only the hatch colour also turns hatching on, using whatever HatchStyle
                ' the cell already holds. After ClearGridHatching that is ForwardDiagonal.
@@ -302,9 +302,9 @@ Partial Module CommonControls
    ''' </summary>
    Friend Function GetGridHatchForeColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Drawing.Color
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                Return cell.HatchForeColor
             End With
          End If
@@ -325,9 +325,9 @@ Partial Module CommonControls
 
    Friend Sub ClearGridHatching(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer)
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                ' Clearing leaves ForwardDiagonal and black in place with UseHatchStyle False. A
                ' later SetGridHatchForeColor alone re-enables hatching with this style.
                cell.HatchStyle = Drawing2D.HatchStyle.ForwardDiagonal
@@ -359,9 +359,9 @@ Partial Module CommonControls
 
    Friend Sub SetGridCellColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellcolor As Drawing.Color, ByVal row As Integer, ByVal col As Integer)
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                cell.BackColor = cellcolor
                SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col) = cell
             End With
@@ -379,9 +379,9 @@ Partial Module CommonControls
    Friend Function GetGridCellColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Drawing.Color
 
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                Return cell.BackColor
             End With
          Else
@@ -404,16 +404,16 @@ Partial Module CommonControls
 
    Friend Sub SetGridFixedBackColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellcolor As Drawing.Color, ByVal row As Integer, ByVal col As Integer)
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               ' FixedBackColor is a field separate from BackColor in DradaVan cells, so the
+               ' FixedBackColor is a field separate from BackColor in RENVEVIAGrid cells, so the
                ' two colours do not overwrite each other there.
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                cell.FixedBackColor = cellcolor
                SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col) = cell
             End With
          Else
-            ' On grids other than DradaVan this writes the same BackColor property as
+            ' On grids other than RENVEVIAGrid this writes the same BackColor property as
             ' SetGridCellColor, so the two setters overwrite each other there.
             SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.BackColor, row, col) = cellcolor
          End If
@@ -425,9 +425,9 @@ Partial Module CommonControls
    Friend Function GetGridFixedBackColor(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Drawing.Color
 
       Try
-         If TypeOf SourceGrid Is DradaVan Then
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                Return cell.FixedBackColor
             End With
          Else
@@ -440,10 +440,10 @@ Partial Module CommonControls
 
    Friend Sub SetGridCellColorInvert(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef LocalInvert As Boolean, ByVal row As Integer, ByVal col As Integer)
       Try
-         ' Inversion is stored only for DradaVan. Other grids ignore this call.
-         If TypeOf SourceGrid Is DradaVan Then
+         ' Inversion is stored only for RENVEVIAGrid. Other grids ignore this call.
+         If TypeOf SourceGrid Is RENVEVIAGrid Then
             With SourceGrid
-               Dim cell As DradaVan.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+               Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                cell.InvertColor = LocalInvert
                SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col) = cell
             End With
@@ -469,13 +469,13 @@ Partial Module CommonControls
 
 
    ''' <summary>
-   ''' Unlike the other cell helpers, this does not check for DradaVan. It assumes the Custom
+   ''' Unlike the other cell helpers, this does not check for RENVEVIAGrid. It assumes the Custom
    ''' cell data is an RENVEVIACellDataStruct, and any failure is swallowed.
    ''' </summary>
    Friend Sub SetGridCellAlignment(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellalignment As C1.Win.C1FlexGrid.TextAlignEnum, ByVal row As Integer, ByVal col As Integer)
-      Dim cell As DradaVan.RENVEVIACellDataStruct
+      Dim cell As RENVEVIAGrid.RENVEVIACellDataStruct
       Try
-         cell = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), DradaVan.RENVEVIACellDataStruct)
+         cell = CType(SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
          cell.Alignment = cellalignment
          SourceGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.Custom, row, col) = cell
       Catch ex As Exception

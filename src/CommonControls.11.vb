@@ -181,11 +181,11 @@ Partial Module CommonControls
     ''' </summary>
     Friend Sub SetGridColAlignment(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellalignment As C1.Win.C1FlexGrid.TextAlignEnum, ByVal col As Integer, Optional SkipTopNumRows As Integer = 1, Optional FixedHeaderAlignment As C1.Win.C1FlexGrid.TextAlignEnum = -1)
         Dim i As Integer
-        Dim tempcellstructtop As DradaVan.RENVEVIACellDataStruct
-        Dim tempcellstruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempcellstructtop As RENVEVIAGrid.RENVEVIACellDataStruct
+        Dim tempcellstruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
-            If TypeOf SourceGrid Is DradaVan Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     If FixedHeaderAlignment >= 0 Then
 
@@ -223,7 +223,7 @@ Partial Module CommonControls
     ''' returns silently.
     ''' </summary>
     Friend Sub SetGridCellDataString(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal cellDataString As String, ByVal row As Integer, ByVal col As Integer)
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -241,7 +241,7 @@ Partial Module CommonControls
     ''' On any error the function falls through and returns Nothing.
     ''' </summary>
     Friend Function GetGridCellDataString(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As String
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -256,7 +256,7 @@ Partial Module CommonControls
 
 
     Friend Sub SetGridCellDataInteger(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal cellDataInteger As Integer, ByVal row As Integer, ByVal col As Integer)
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -274,7 +274,7 @@ Partial Module CommonControls
     ''' On any error the function falls through and returns 0.
     ''' </summary>
     Friend Function GetGridCellDataInteger(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Integer
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -288,7 +288,7 @@ Partial Module CommonControls
     End Function
 
     Friend Sub SetGridCellDataSingle(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal cellDataSingle As Single, ByVal row As Integer, ByVal col As Integer)
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -306,7 +306,7 @@ Partial Module CommonControls
     ''' On any error the function falls through and returns 0.
     ''' </summary>
     Friend Function GetGridCellDataSingle(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Single
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -321,7 +321,7 @@ Partial Module CommonControls
 
 
     Friend Sub SetGridRadioButtonState(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal RadioButtonState As C1.Win.C1FlexGrid.Classic.CellCheckedSettings, ByVal row As Integer, ByVal col As Integer)
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -340,7 +340,7 @@ Partial Module CommonControls
     ''' On any error the function falls through and returns the enum's zero value.
     ''' </summary>
     Friend Function GetGridRadioButtonState(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As C1.Win.C1FlexGrid.Classic.CellCheckedSettings
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -355,7 +355,7 @@ Partial Module CommonControls
 
 
     Friend Sub SetGridCellBold(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellBold As Boolean, ByVal row As Integer, ByVal col As Integer)
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -384,7 +384,7 @@ Partial Module CommonControls
     End Sub
 
     Friend Sub SetGridCellItalic(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellItalic As Boolean, ByVal row As Integer, ByVal col As Integer)
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -412,7 +412,7 @@ Partial Module CommonControls
     End Sub
 
     Friend Sub SetGridCellUnderline(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellUnderline As Boolean, ByVal row As Integer, ByVal col As Integer)
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid
@@ -441,7 +441,7 @@ Partial Module CommonControls
 
 
     Friend Sub SetGridCellStrikeout(ByRef SourceGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef cellStrikeout As Boolean, ByVal row As Integer, ByVal col As Integer)
-        Dim tempCellStruct As DradaVan.RENVEVIACellDataStruct
+        Dim tempCellStruct As RENVEVIAGrid.RENVEVIACellDataStruct
 
         Try
             With SourceGrid

@@ -558,7 +558,7 @@ Partial Module CommonControls
 		End With
 	End Function
 
-	Friend Sub CheckboxGrid_SelectAll(GRD As DradaVan, Optional RowHeaderValue As Integer = 0)
+	Friend Sub CheckboxGrid_SelectAll(GRD As RENVEVIAGrid, Optional RowHeaderValue As Integer = 0)
 		' The grid is hidden while rows are checked one by one and shown again at the end.
 		GRD.Visible = False
 		Dim ActiveSelectableHeader As Integer = -1
@@ -582,7 +582,7 @@ Partial Module CommonControls
 		GRD.Visible = True
 	End Sub
 
-	Friend Sub CheckboxGrid_SelectNone(GRD As DradaVan, Optional RowHeaderValue As Integer = 0)
+	Friend Sub CheckboxGrid_SelectNone(GRD As RENVEVIAGrid, Optional RowHeaderValue As Integer = 0)
 		GRD.Visible = False
 		For rowid As Integer = 0 To GRD.Rows - 1
 			If Not GRD.RowData(rowid) = RowHeaderValue Then 'subrows 

@@ -28,7 +28,7 @@ Partial Module CommonControls
 
 #Region " CheckboxGridControls "
 
-    Friend Sub CheckboxGrid_SelectInvert(ByVal GRD As DradaVan, Optional ByVal RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_SelectInvert(ByVal GRD As RENVEVIAGrid, Optional ByVal RowHeaderValue As Integer = 0)
         GRD.Visible = False
         Dim HeaderLast As Integer = -1
 
@@ -55,7 +55,7 @@ Partial Module CommonControls
         GRD.Visible = True
     End Sub
 
-    Friend Sub CheckboxGrid_CollapseAll(ByVal GRD As DradaVan, Optional ByVal RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_CollapseAll(ByVal GRD As RENVEVIAGrid, Optional ByVal RowHeaderValue As Integer = 0)
         '   This collapses all header rows and unhides all child rows in a CheckBoxGrid
 
         GRD.Visible = False
@@ -72,7 +72,7 @@ Partial Module CommonControls
 
     End Sub
 
-    Friend Sub CheckboxGrid_ExpandAll(ByVal GRD As DradaVan, Optional ByVal RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_ExpandAll(ByVal GRD As RENVEVIAGrid, Optional ByVal RowHeaderValue As Integer = 0)
         '   This expands all header rows and unhides all child rows in a CheckBoxGrid
 
         GRD.Visible = True
@@ -89,7 +89,7 @@ Partial Module CommonControls
 
     End Sub
 
-    Friend Sub CheckboxGrid_ExpandSelected(ByVal GRD As DradaVan, Optional ByVal RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_ExpandSelected(ByVal GRD As RENVEVIAGrid, Optional ByVal RowHeaderValue As Integer = 0)
         '   This expands all header rows and unhides the selected child rows in a CheckBoxGrid
 
         GRD.Visible = False
@@ -114,7 +114,7 @@ Partial Module CommonControls
     ''' above iChildRow because the loop has no lower bound. If iChildRow is itself a header, the
     ''' header before it is returned.
     ''' </summary>
-    Friend Function CheckboxGrid_GetGridHeaderRowFromChildRow(ByVal GRD As DradaVan, ByVal iChildRow As Integer, Optional ByVal RowHeaderValue As Integer = 0)
+    Friend Function CheckboxGrid_GetGridHeaderRowFromChildRow(ByVal GRD As RENVEVIAGrid, ByVal iChildRow As Integer, Optional ByVal RowHeaderValue As Integer = 0)
         'Returns the header row index where iChildRow is a child of
 
         GRD.Visible = False
@@ -128,7 +128,7 @@ Partial Module CommonControls
 
     End Function
 
-    Friend Sub CheckboxGrid_SetHeaderCheckState(ByVal GRD As DradaVan, ByVal iHeaderRow As Integer, Optional ByVal RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_SetHeaderCheckState(ByVal GRD As RENVEVIAGrid, ByVal iHeaderRow As Integer, Optional ByVal RowHeaderValue As Integer = 0)
         '   This sets the header row check state from the check states of its children
         '       If all children are checked, set the header row to checked
         '       If all children are unchecked, set the header row to unchecked
@@ -309,7 +309,7 @@ Partial Module CommonControls
     ''' Changed cells are shown in the style set by MDPref.DataChangeType: 1 background colour, 2
     ''' box, 3 both.
     ''' </summary>
-    Friend Sub ShowDataChangesOnGrid(ByRef LocalGrid As DradaVan, Optional ByRef CheckOnlyRow As Integer = 0, Optional ByRef NormalRowColor As Color = Nothing)
+    Friend Sub ShowDataChangesOnGrid(ByRef LocalGrid As RENVEVIAGrid, Optional ByRef CheckOnlyRow As Integer = 0, Optional ByRef NormalRowColor As Color = Nothing)
         'Checks values in each cell vs. the cell above. If they are different, color the cell.
 
         If NormalRowColor = Nothing Then

@@ -80,7 +80,7 @@ Partial Module CommonControls
                 If TypeOf SourceContainer.Controls(i) Is RENVEVIAComboBox Then
                     EnableComboBox(SourceContainer.Controls(i), ActionFlag, False)
                 Else
-                    If TypeOf SourceContainer.Controls(i) Is SelteVel Then
+                    If TypeOf SourceContainer.Controls(i) Is UnitComboBox Then
                         EnableUnitComboBox(SourceContainer.Controls(i), ActionFlag, False)
                     Else
                         If TypeOf SourceContainer.Controls(i) Is TextBox Then
@@ -150,7 +150,7 @@ Partial Module CommonControls
 
     End Sub
 
-    Friend Sub EnableUnitComboBox(ByRef Combo1 As SelteVel, ByRef State As Boolean, Optional ByRef SetEnable As Boolean = False)
+    Friend Sub EnableUnitComboBox(ByRef Combo1 As UnitComboBox, ByRef State As Boolean, Optional ByRef SetEnable As Boolean = False)
 
         '- Change the color property in the combobox
         '   when control is disabled so it mimics a label.  Since the

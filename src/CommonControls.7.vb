@@ -243,7 +243,7 @@ err_heading:
 
     End Function
 
-    Public Function Change_ComboBox_ListIndex(ByRef Combo As SelteVel, ComboBox_Text As String, Optional ByRef PartialMatch As Boolean = False, Optional ByRef ResetIndex As Boolean = False, Optional ByRef STDPartialMatch As Boolean = False) As Boolean
+    Public Function Change_ComboBox_ListIndex(ByRef Combo As UnitComboBox, ComboBox_Text As String, Optional ByRef PartialMatch As Boolean = False, Optional ByRef ResetIndex As Boolean = False, Optional ByRef STDPartialMatch As Boolean = False) As Boolean
         'PartialMatch - First, look for the index in the list that EXACTLY matches the input string, if not found, then
         '               set PartialMatch to TRUE to look for the FIRST index value that has as a substring of the combo list
 

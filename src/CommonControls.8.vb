@@ -14,7 +14,7 @@ Partial Module CommonControls
     ''' matching is case-sensitive, and an empty search text matches the first item because IndexOf
     ''' of "" is 0.
     ''' </summary>
-    Public Function Find_ComboBox_ListIndex(ByRef Combo As SelteVel, ByVal ComboBox_Text As String, Optional ByRef PartialMatch As Boolean = False, Optional ByRef STDPartialMatch As Boolean = False) As Integer
+    Public Function Find_ComboBox_ListIndex(ByRef Combo As UnitComboBox, ByVal ComboBox_Text As String, Optional ByRef PartialMatch As Boolean = False, Optional ByRef STDPartialMatch As Boolean = False) As Integer
         'Combo is the combobox name
         'ComboBox_Text is usually a variable
         'set PartialMatch = TRUE to allow finding the first string that has a partial match with ComboBox_Text

@@ -449,7 +449,7 @@ Partial Module ComponentData
         If Change_ComboBox_ListIndex(ListBox, ParameterData.PreferredUnits(6), False, False, False) Then Exit Sub
 
     End Sub
-    Sub SetListIndexToUnits(ByRef ListBox As SelteVel, ByRef InputUnits As String)
+    Sub SetListIndexToUnits(ByRef ListBox As UnitComboBox, ByRef InputUnits As String)
 
         'find if listbox has a pressure unit, property name = InputUnits
         If Change_ComboBox_ListIndex(ListBox, InputUnits, False, False, False) Then Exit Sub

@@ -4,7 +4,7 @@ Partial Class ControlValve_Form
     Inherits System.Windows.Forms.Form
 
     Public WithEvents TXT_Check As TextBox
-    Public WithEvents CMB_FlowAreaUnits As SelteVel
+    Public WithEvents CMB_FlowAreaUnits As UnitComboBox
     Public WithEvents BTN_ShowCVOpenPctGraph As Button
     Public WithEvents GRD_PctOpen As C1FlexGridClassic
     Public WithEvents LBL_OptionalColor As Label
@@ -17,8 +17,8 @@ Partial Class ControlValve_Form
     Public WithEvents OPT_InitialPressure_Head As RadioButton
     Public WithEvents OPT_InitialPressure_Pressure As RadioButton
     Public WithEvents TXT_InitialPressure As TextBox
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents TXT_InitialTemperature As TextBox
     Public WithEvents LBL_InitialTemperature As Label
     Public WithEvents LBL_InitialPressure As Label

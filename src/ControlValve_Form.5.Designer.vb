@@ -11,7 +11,7 @@ Partial Class ControlValve_Form
 		Me.BTN_OK = New System.Windows.Forms.Button
 		Me.FRM_Elevation = New System.Windows.Forms.GroupBox
 		Me.TXT_Elevation = New System.Windows.Forms.TextBox
-		Me.CMB_ElevationUnits = New SelteVel
+		Me.CMB_ElevationUnits = New UnitComboBox
 		Me.TXT_ElevationOut = New System.Windows.Forms.TextBox
 		Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox
 		Me.LBL_ElevationIn = New System.Windows.Forms.Label
@@ -38,7 +38,7 @@ Partial Class ControlValve_Form
 		Me.OPT_OverrideStagnation_Stagnation = New System.Windows.Forms.RadioButton
 		Me.OPT_OverrideStagnation_Static = New System.Windows.Forms.RadioButton
 		Me.TXT_OverrideValue = New System.Windows.Forms.TextBox
-		Me.CMB_OverrideUnits = New SelteVel
+		Me.CMB_OverrideUnits = New UnitComboBox
 		Me.OPT_OverrideType_Head = New System.Windows.Forms.RadioButton
 		Me.OPT_OverrideType_Pressure = New System.Windows.Forms.RadioButton
 		Me.CMB_OverrideFunction = New RENVEVIAComboBox
@@ -50,7 +50,7 @@ Partial Class ControlValve_Form
 		Me.FRM_Stag = New System.Windows.Forms.Panel
 		Me.OPT_Stagnation_Static = New System.Windows.Forms.RadioButton
 		Me.OPT_Stagnation_Stagnation = New System.Windows.Forms.RadioButton
-		Me.CMB_ControlUnits = New SelteVel
+		Me.CMB_ControlUnits = New UnitComboBox
 		Me.TXT_Control = New System.Windows.Forms.TextBox
 		Me.LBL_Control = New System.Windows.Forms.Label
 		Me.FRM_Action = New System.Windows.Forms.GroupBox
@@ -73,7 +73,7 @@ Partial Class ControlValve_Form
 		Me.OPT_FromOpenPctTable = New System.Windows.Forms.RadioButton
 		Me.OPT_FixedLoss = New System.Windows.Forms.RadioButton
 		Me.OPT_Loss_KvConstant = New System.Windows.Forms.RadioButton
-		Me.CMB_IDUnits = New SelteVel
+		Me.CMB_IDUnits = New UnitComboBox
 		Me.TXT_ID = New System.Windows.Forms.TextBox
 		Me.BTN_IDInfo = New System.Windows.Forms.Button
 		Me.TXT_Xt = New System.Windows.Forms.TextBox
@@ -152,7 +152,7 @@ Partial Class ControlValve_Form
 		Me.CMB_EventFirstObject_FirstEvent = New RENVEVIAComboBox
 		Me.CMB_EventFirstLocation_FirstEvent = New RENVEVIAComboBox
 		Me.TXT_EventValue_FirstEvent = New System.Windows.Forms.TextBox
-		Me.CMB_EventValueUnits_FirstEvent = New SelteVel
+		Me.CMB_EventValueUnits_FirstEvent = New UnitComboBox
 		Me.CMB_EventParameter_FirstEvent = New RENVEVIAComboBox
 		Me.LBL_Operator_FirstEvent = New System.Windows.Forms.Label
 		Me.LBL_EventSecondObject_FirstEvent = New System.Windows.Forms.Label
@@ -162,7 +162,7 @@ Partial Class ControlValve_Form
 		Me.TAB_Event_SecondEvent = New RENVEVIATabPage
 		Me.FRM_EventTab_SecondEvent = New System.Windows.Forms.Panel
 		Me.CMB_EventParameter_SecondEvent = New RENVEVIAComboBox
-		Me.CMB_EventValueUnits_SecondEvent = New SelteVel
+		Me.CMB_EventValueUnits_SecondEvent = New UnitComboBox
 		Me.TXT_EventValue_SecondEvent = New System.Windows.Forms.TextBox
 		Me.CMB_EventFirstLocation_SecondEvent = New RENVEVIAComboBox
 		Me.CMB_EventFirstObject_SecondEvent = New RENVEVIAComboBox
@@ -186,7 +186,7 @@ Partial Class ControlValve_Form
 		Me.CMB_AutofillGrid = New RENVEVIAComboBox
 		Me.BTN_AutofillGrid = New System.Windows.Forms.Button
 		Me.TXT_Check = New System.Windows.Forms.TextBox
-		Me.CMB_FlowAreaUnits = New SelteVel
+		Me.CMB_FlowAreaUnits = New UnitComboBox
 		Me.GRD_PctOpen = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.LBL_OptionalColor = New System.Windows.Forms.Label
 		Me.BTN_ShowCVOpenPctGraph = New System.Windows.Forms.Button
@@ -199,8 +199,8 @@ Partial Class ControlValve_Form
 		Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton
 		Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton
 		Me.TXT_InitialPressure = New System.Windows.Forms.TextBox
-		Me.CMB_InitialPressureUnits = New SelteVel
-		Me.CMB_InitialTemperatureUnits = New SelteVel
+		Me.CMB_InitialPressureUnits = New UnitComboBox
+		Me.CMB_InitialTemperatureUnits = New UnitComboBox
 		Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox
 		Me.LBL_InitialTemperature = New System.Windows.Forms.Label
 		Me.LBL_InitialPressure = New System.Windows.Forms.Label

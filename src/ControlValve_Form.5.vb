@@ -15,7 +15,7 @@ Partial Friend Class ControlValve_Form
 
 #Region "Class Variables"
 
-	Public WithEvents CMB_IDUnits As SelteVel
+	Public WithEvents CMB_IDUnits As UnitComboBox
 	Public WithEvents CMB_NumRatePoints As RENVEVIAComboBox
 
 #End Region 'Class Variables

@@ -38,7 +38,7 @@ Partial Class ControlValve_Form
 
     Public WithEvents BTN_OK As Button
     Public WithEvents TXT_Elevation As TextBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_ElevationOut As TextBox
     Public WithEvents CHK_ElevationSame As CheckBox
     Public WithEvents LBL_ElevationIn As Label
@@ -60,7 +60,7 @@ Partial Class ControlValve_Form
     Public WithEvents OPT_OverrideStagnation_Static As RadioButton
     Public WithEvents FRM_OverrideStagnation As Panel
     Public WithEvents TXT_OverrideValue As TextBox
-    Public WithEvents CMB_OverrideUnits As SelteVel
+    Public WithEvents CMB_OverrideUnits As UnitComboBox
     Public WithEvents OPT_OverrideType_Head As RadioButton
     Public WithEvents OPT_OverrideType_Pressure As RadioButton
     Public WithEvents CMB_OverrideFunction As RENVEVIAComboBox
@@ -72,7 +72,7 @@ Partial Class ControlValve_Form
     Public WithEvents OPT_Stagnation_Static As RadioButton
     Public WithEvents OPT_Stagnation_Stagnation As RadioButton
     Public WithEvents FRM_Stag As Panel
-    Public WithEvents CMB_ControlUnits As SelteVel
+    Public WithEvents CMB_ControlUnits As UnitComboBox
     Public WithEvents TXT_Control As TextBox
     Public WithEvents LBL_Control As Label
     Public WithEvents FRM_Control As GroupBox

@@ -71,7 +71,7 @@ Partial Friend Class CostApplicationMgr_Form
             ' The outline tree is drawn in column 0, where the group, object and category
             ' headers are written.
             .OutlineCol = 0
-            .InitDradaVan(Name, False)
+            .InitRENVEVIAGrid(Name, False)
         End With
 
         'Pipe Cost Info

@@ -22,7 +22,7 @@ Partial Class CostApplicationMgr_Form
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
-	Public WithEvents GRD_CostApply As CodeBase.DradaVan
+	Public WithEvents GRD_CostApply As CodeBase.RENVEVIAGrid
 	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 	Public WithEvents IMG_OptUnSelected As System.Windows.Forms.PictureBox
 	Public WithEvents IMG_OptSelected As System.Windows.Forms.PictureBox
@@ -59,7 +59,7 @@ Partial Class CostApplicationMgr_Form
         Me.IMG_OptSelected = New System.Windows.Forms.PictureBox
         Me.LBL_ExpandCollapse = New System.Windows.Forms.Label
         Me.CMB_ExpandCollapse = New CodeBase.RENVEVIAComboBox
-        Me.GRD_CostApply = New CodeBase.DradaVan
+        Me.GRD_CostApply = New CodeBase.RENVEVIAGrid
         Me.FRM_DataChange.SuspendLayout()
         Me.FRM_ApplyTo.SuspendLayout()
         Me.FRM_DataToChange.SuspendLayout()

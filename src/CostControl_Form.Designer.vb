@@ -20,18 +20,18 @@
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents OPT_EnergyCostSource_ThisInformation As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnergyCostSource_CostDatabases As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EnergyMonetaryUnit As SelteVel
-    Public WithEvents CMB_EnergyCostPerUnits As SelteVel
+    Public WithEvents CMB_EnergyMonetaryUnit As UnitComboBox
+    Public WithEvents CMB_EnergyCostPerUnits As UnitComboBox
     Public WithEvents TXT_EnergyCost As System.Windows.Forms.TextBox
     Public WithEvents LBL_EnergyExplanation As System.Windows.Forms.Label
     Public WithEvents LBL_EnergyPer As System.Windows.Forms.Label
     Public WithEvents LBL_EnergyCost As System.Windows.Forms.Label
     Public WithEvents FRM_EnergyCost As System.Windows.Forms.GroupBox
     Public WithEvents TXT_MaxInitialCost As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RatePerPeriod As SelteVel
+    Public WithEvents CMB_RatePerPeriod As UnitComboBox
     Public WithEvents TXT_InflationRate As System.Windows.Forms.TextBox
     Public WithEvents TXT_InterestRate As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SystemLifeUnits As SelteVel
+    Public WithEvents CMB_SystemLifeUnits As UnitComboBox
     Public WithEvents TXT_Life As System.Windows.Forms.TextBox
     Public WithEvents LBL_Percent_Inflation As System.Windows.Forms.Label
     Public WithEvents LBL_Percent_Interest As System.Windows.Forms.Label
@@ -126,11 +126,11 @@
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.mAllData = New System.Windows.Forms.ToolStripMenuItem()
         Me.BTN_SameAsParent = New AFTButtonSplit()
-        Me.CMB_EnergyMonetaryUnit = New SelteVel()
-        Me.CMB_EnergyCostPerUnits = New SelteVel()
-        Me.CMB_MaxInitialCostUnits = New SelteVel()
-        Me.CMB_RatePerPeriod = New SelteVel()
-        Me.CMB_SystemLifeUnits = New SelteVel()
+        Me.CMB_EnergyMonetaryUnit = New UnitComboBox()
+        Me.CMB_EnergyCostPerUnits = New UnitComboBox()
+        Me.CMB_MaxInitialCostUnits = New UnitComboBox()
+        Me.CMB_RatePerPeriod = New UnitComboBox()
+        Me.CMB_SystemLifeUnits = New UnitComboBox()
         Me.CMB_OptimizationMethod = New RENVEVIAComboBox()
         Me.LST_ObjectivesExclusive = New RENVEVIAListBox()
         Me.LST_Objectives = New RENVEVIACheckedListBox()
@@ -972,7 +972,7 @@
     Friend WithEvents mMaximumInitialCost As ToolStripMenuItem
     Friend WithEvents mAllData As ToolStripMenuItem
     Friend WithEvents mEnergyCosts As ToolStripMenuItem
-    Public WithEvents CMB_MaxInitialCostUnits As SelteVel
+    Public WithEvents CMB_MaxInitialCostUnits As UnitComboBox
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
     Friend WithEvents BTN_SameAsParent As AFTButtonSplit

@@ -6,19 +6,19 @@ Partial Class CurveFit_Form
     Friend WithEvents PNL_SolidProps As System.Windows.Forms.Panel
     Friend WithEvents PNL_PumpConfigType As System.Windows.Forms.Panel
     Friend WithEvents PNL_CurveData As System.Windows.Forms.Panel
-    Public WithEvents CMB_ImpellerDiaUnits As SelteVel
+    Public WithEvents CMB_ImpellerDiaUnits As UnitComboBox
     Public WithEvents CMB_CurveOrder As RENVEVIAComboBox
-    Public WithEvents CMB_D50_Units As SelteVel
-    Public WithEvents CMB_PressEnthUnits As SelteVel
-    Public WithEvents CMB_RefEnthalpyUnits As SelteVel
-    Public WithEvents CMB_MaterialDensityUnits As SelteVel
-    Public WithEvents CMB_PressDensityUnits As SelteVel
+    Public WithEvents CMB_D50_Units As UnitComboBox
+    Public WithEvents CMB_PressEnthUnits As UnitComboBox
+    Public WithEvents CMB_RefEnthalpyUnits As UnitComboBox
+    Public WithEvents CMB_MaterialDensityUnits As UnitComboBox
+    Public WithEvents CMB_PressDensityUnits As UnitComboBox
     Public WithEvents CMB_ImpellerDia As RENVEVIAComboBox
     Public WithEvents CMB_RPM As RENVEVIAComboBox
-    Public WithEvents CMB_SolidDensityUnits As SelteVel
-    Public WithEvents CMB_SolidSpecificHeatUnits As SelteVel
-    Public WithEvents CMB_SolidConductivityUnits As SelteVel
-    Public WithEvents CMB_SolidTemperatureUnits As SelteVel
+    Public WithEvents CMB_SolidDensityUnits As UnitComboBox
+    Public WithEvents CMB_SolidSpecificHeatUnits As UnitComboBox
+    Public WithEvents CMB_SolidConductivityUnits As UnitComboBox
+    Public WithEvents CMB_SolidTemperatureUnits As UnitComboBox
     Friend WithEvents PNL_OKCancelHelp As System.Windows.Forms.Panel
     Public WithEvents GRA_Curve_0 As RENVEVIAGraph
     Friend WithEvents PNL_Graph_0_Controls As System.Windows.Forms.Panel

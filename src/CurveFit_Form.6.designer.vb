@@ -17,7 +17,7 @@ Partial Class CurveFit_Form
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents LBL_MinTempUnits As System.Windows.Forms.Label
     Public WithEvents LBL_MaxTempUnits As System.Windows.Forms.Label
-    Public WithEvents CMB_UserRefDensityUnits As SelteVel
+    Public WithEvents CMB_UserRefDensityUnits As UnitComboBox
     Friend WithEvents TXT_UserRefDensity As System.Windows.Forms.TextBox
     Friend WithEvents OPT_UserSpecified As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_NoDensityCorrection As System.Windows.Forms.RadioButton
@@ -27,7 +27,7 @@ Partial Class CurveFit_Form
     Friend WithEvents FRM_ReferenceDensity As System.Windows.Forms.GroupBox
     Public WithEvents BTN_RefDesnityInfo As System.Windows.Forms.Button
     Public WithEvents TXT_SolidBulkMod As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SolidBulkModUnits As SelteVel
+    Public WithEvents CMB_SolidBulkModUnits As UnitComboBox
     Public WithEvents LBL_SolidBulkMod As System.Windows.Forms.Label
     Friend WithEvents TAB_Graph_5 As RENVEVIATabPage
     Friend WithEvents PNL_Graph_5_Controls As System.Windows.Forms.Panel

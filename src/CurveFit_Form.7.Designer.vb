@@ -14,11 +14,11 @@ Partial Class CurveFit_Form
     Friend WithEvents BTN_EditDensityPressures As CodeBase.AFTButtonSplit
     Friend WithEvents BTN_EditEnthalpyPressures As CodeBase.AFTButtonSplit
     Friend WithEvents PNL_CompressionRatioReference As System.Windows.Forms.Panel
-    Public WithEvents CMB_RefInletTemperatureUnits As SelteVel
+    Public WithEvents CMB_RefInletTemperatureUnits As UnitComboBox
     Friend WithEvents OPT_ISOConditions As System.Windows.Forms.RadioButton
     Friend WithEvents TXT_RefInletTemperature As System.Windows.Forms.TextBox
     Friend WithEvents OPT_UserSpecifiedInletConditions As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_RefInletPressureUnits As SelteVel
+    Public WithEvents CMB_RefInletPressureUnits As UnitComboBox
     Friend WithEvents TXT_RefInletPressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_RefInletPressure As System.Windows.Forms.Label
     Public WithEvents LBL_RefInletTemperature As System.Windows.Forms.Label

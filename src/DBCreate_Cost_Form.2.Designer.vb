@@ -2,7 +2,7 @@ Partial Class DBCreate_Cost_Form
     Inherits System.Windows.Forms.Form
 
     Public WithEvents BTN_DeleteJctCost As System.Windows.Forms.Button
-    Public WithEvents GRD_JctCosts As CodeBase.DradaVan
+    Public WithEvents GRD_JctCosts As CodeBase.RENVEVIAGrid
     Public WithEvents LBL_CurrentJunction As System.Windows.Forms.Label
     Public WithEvents LBL_JctList As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
@@ -20,7 +20,7 @@ Partial Class DBCreate_Cost_Form
     Public WithEvents LBL_Abbreviations_Diameter As System.Windows.Forms.Label
     Public WithEvents LBL_Abbreviations_Abbreviations As System.Windows.Forms.Label
     Public WithEvents FRM_ValveDef As System.Windows.Forms.GroupBox
-    Public WithEvents GRD_AddLossCosts As CodeBase.DradaVan
+    Public WithEvents GRD_AddLossCosts As CodeBase.RENVEVIAGrid
     Public WithEvents LBL_CurrentAddLoss As System.Windows.Forms.Label
     Public WithEvents LBL_AddLossList As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
@@ -35,7 +35,7 @@ Partial Class DBCreate_Cost_Form
     Public WithEvents BTN_ScaleMultiplier As Windows.Forms.Button
     Public WithEvents BTN_RenameScaleTable As Windows.Forms.Button
     Public WithEvents BTN_DeleteScaleTable As Windows.Forms.Button
-    Public WithEvents CMB_ScaleTableUnits As CodeBase.SelteVel
+    Public WithEvents CMB_ScaleTableUnits As CodeBase.UnitComboBox
     Public WithEvents BTN_AddScaleTable As Windows.Forms.Button
     Public WithEvents GRD_ScaleTable As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_Tables As Windows.Forms.Label

@@ -56,8 +56,8 @@ Partial Friend Class DBCreate_Cost_Form
         If EXE_Mode = True Then On Error Resume Next
         Call CommonControls.SetFonts(Me)
 		Call CommonControls.SetFormStyles(Me, 0)
-		Call GRD_MaterialCosts.InitDradaVan(Name, False)
-		Call GRD_JctCosts.InitDradaVan(Name, False)
+		Call GRD_MaterialCosts.InitRENVEVIAGrid(Name, False)
+		Call GRD_JctCosts.InitRENVEVIAGrid(Name, False)
 		Call SetMaterialIconImages()
 		Call SetSummaryIconImages()
 		Me.ForeColor = SystemColors.WindowText

@@ -712,7 +712,7 @@ Partial Friend Class DBCreate_Cost_Form
 
     End Sub
 
-    Private Sub FindColRange(ByRef Grid1 As DradaVan, ByRef FirstCol As Integer, ByRef LastCol As Integer)
+    Private Sub FindColRange(ByRef Grid1 As RENVEVIAGrid, ByRef FirstCol As Integer, ByRef LastCol As Integer)
 
         With Grid1
             FirstCol = .Selection.c1

@@ -18,7 +18,7 @@ Partial Friend Class DBCreate_Cost_Form
         Dim GridTitle As String
         Dim RefTitle As String
         Dim response As DialogResult
-        Dim objgrid As DradaVan
+        Dim objgrid As RENVEVIAGrid
         Dim MatName As String, JctTypeName As String, CostPerName As String
         Dim GroupName As String
         Dim costtype As optobjCostTypeEnum
@@ -27,7 +27,7 @@ Partial Friend Class DBCreate_Cost_Form
         Dim x As Integer
         Dim IgnoreThisWarning As Boolean
 
-        ' The column range is found through an DradaVan reference, which is then assigned back
+        ' The column range is found through an RENVEVIAGrid reference, which is then assigned back
         ' to the ByRef parameter.
         objgrid = Grid1
         FindColRange(objgrid, StartCol, EndCol)
@@ -86,7 +86,7 @@ Partial Friend Class DBCreate_Cost_Form
 
     End Function
 
-    Private Function EnableDeleteCostButton(ByRef Grid1 As DradaVan) As Boolean
+    Private Function EnableDeleteCostButton(ByRef Grid1 As RENVEVIAGrid) As Boolean
 
         'Note: This function must be a boolean in order to be called from the calculation object's Function Enabled_Column block 
 

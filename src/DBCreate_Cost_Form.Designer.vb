@@ -41,7 +41,7 @@ Partial Class DBCreate_Cost_Form
     Public WithEvents OPT_CostType_NonMonetary As RadioButton
     Public WithEvents OPT_CostType_Monetary As RadioButton
     Public WithEvents TXT_Association As TextBox
-    Public WithEvents CMB_MonetaryUnit As SelteVel
+    Public WithEvents CMB_MonetaryUnit As UnitComboBox
     Public WithEvents TXT_Description As TextBox
     Public WithEvents TXT_Notes As TextBox
     Public WithEvents GRD_GlobalMultipliers As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -65,7 +65,7 @@ Partial Class DBCreate_Cost_Form
     Public WithEvents OPT_Sort_MaterialSizeType As RadioButton
     Public WithEvents OPT_Sort_MaterialTypeSize As RadioButton
     Public WithEvents FRM_Sort As GroupBox
-    Public WithEvents GRD_MaterialCosts As DradaVan
+    Public WithEvents GRD_MaterialCosts As RENVEVIAGrid
     Public WithEvents BTN_DeleteMaterialCost As Button
     Public WithEvents BTN_NewMaterialCost As Button
     Public WithEvents LBL_Diameter As Label

@@ -27,7 +27,7 @@
 	Public WithEvents LBL_NoDBMessage As System.Windows.Forms.Label
 	Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
 	Public WithEvents TXT_Description As System.Windows.Forms.TextBox
-    Public WithEvents CMB_MonetaryUnit As SelteVel
+    Public WithEvents CMB_MonetaryUnit As UnitComboBox
 	Public WithEvents TXT_Association As System.Windows.Forms.TextBox
 	Public WithEvents BTN_NoneGlobal As System.Windows.Forms.Button
 	Public WithEvents GRD_GlobalMultipliers As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -51,7 +51,7 @@
 	Public WithEvents TAB_EnergyCosts As RENVEVIATabPage
 	Public WithEvents BTN_RenameScaleTable As System.Windows.Forms.Button
 	Public WithEvents BTN_DeleteScaleTable As System.Windows.Forms.Button
-	Public WithEvents CMB_ScaleTableUnits As SelteVel
+	Public WithEvents CMB_ScaleTableUnits As UnitComboBox
 	Public WithEvents BTN_AddScaleTable As System.Windows.Forms.Button
 	Public WithEvents GRD_ScaleTable As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 	Public WithEvents LBL_Tables As System.Windows.Forms.Label
@@ -79,7 +79,7 @@
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.TXT_Notes = New System.Windows.Forms.TextBox
         Me.TXT_Description = New System.Windows.Forms.TextBox
-        Me.CMB_MonetaryUnit = New SelteVel
+        Me.CMB_MonetaryUnit = New UnitComboBox
         Me.TXT_Association = New System.Windows.Forms.TextBox
         Me.BTN_NoneGlobal = New System.Windows.Forms.Button
         Me.GRD_GlobalMultipliers = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -112,7 +112,7 @@
         Me.LVW_ScaleTables = New System.Windows.Forms.ListView
         Me.BTN_RenameScaleTable = New System.Windows.Forms.Button
         Me.BTN_DeleteScaleTable = New System.Windows.Forms.Button
-        Me.CMB_ScaleTableUnits = New SelteVel
+        Me.CMB_ScaleTableUnits = New UnitComboBox
         Me.BTN_AddScaleTable = New System.Windows.Forms.Button
         Me.GRD_ScaleTable = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Me.LBL_Tables = New System.Windows.Forms.Label

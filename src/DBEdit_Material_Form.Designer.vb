@@ -18,18 +18,18 @@ Partial Class DBEdit_Material_Form
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents CMB_WallThicknessUnits As SelteVel
+	Public WithEvents CMB_WallThicknessUnits As UnitComboBox
     Public WithEvents TXT_WallThickness As System.Windows.Forms.TextBox
     Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NonCylinder2Units As SelteVel
+    Public WithEvents CMB_NonCylinder2Units As UnitComboBox
     Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NonCylinder1Units As SelteVel
+    Public WithEvents CMB_NonCylinder1Units As UnitComboBox
     Public WithEvents CMB_Geometry As RENVEVIAComboBox
     Public WithEvents TXT_FrictionDescription As System.Windows.Forms.TextBox
     Public WithEvents CMB_RoughnessType As RENVEVIAComboBox
     Public WithEvents TXT_Roughness As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RoughnessUnits As SelteVel
-    Public WithEvents CMB_InnerDiameterUnits As SelteVel
+    Public WithEvents CMB_RoughnessUnits As UnitComboBox
+    Public WithEvents CMB_InnerDiameterUnits As UnitComboBox
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button
@@ -39,7 +39,7 @@ Partial Class DBEdit_Material_Form
     Public WithEvents TXT_InsulationDescription As System.Windows.Forms.TextBox
     Public WithEvents CMB_InsulationDatabase As RENVEVIAComboBox
     Public WithEvents TXT_InsulationThickness As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InsulationThicknessUnits As SelteVel
+    Public WithEvents CMB_InsulationThicknessUnits As UnitComboBox
     Public WithEvents LBL_WallThickness As System.Windows.Forms.Label
     Public WithEvents LBL_NonCylinder2 As System.Windows.Forms.Label
     Public WithEvents LBL_NonCylinder1 As System.Windows.Forms.Label
@@ -60,18 +60,18 @@ Partial Class DBEdit_Material_Form
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.CMB_WallThicknessUnits = New SelteVel
+        Me.CMB_WallThicknessUnits = New UnitComboBox
         Me.TXT_WallThickness = New System.Windows.Forms.TextBox
         Me.TXT_NonCylinder2 = New System.Windows.Forms.TextBox
-        Me.CMB_NonCylinder2Units = New SelteVel
+        Me.CMB_NonCylinder2Units = New UnitComboBox
         Me.TXT_NonCylinder1 = New System.Windows.Forms.TextBox
-        Me.CMB_NonCylinder1Units = New SelteVel
+        Me.CMB_NonCylinder1Units = New UnitComboBox
         Me.CMB_Geometry = New RENVEVIAComboBox
         Me.TXT_FrictionDescription = New System.Windows.Forms.TextBox
         Me.CMB_RoughnessType = New RENVEVIAComboBox
         Me.TXT_Roughness = New System.Windows.Forms.TextBox
-        Me.CMB_RoughnessUnits = New SelteVel
-        Me.CMB_InnerDiameterUnits = New SelteVel
+        Me.CMB_RoughnessUnits = New UnitComboBox
+        Me.CMB_InnerDiameterUnits = New UnitComboBox
         Me.TXT_InnerDiameter = New System.Windows.Forms.TextBox
         Me.BTN_Cancel = New System.Windows.Forms.Button
         Me.BTN_OK = New System.Windows.Forms.Button
@@ -81,7 +81,7 @@ Partial Class DBEdit_Material_Form
         Me.TXT_InsulationDescription = New System.Windows.Forms.TextBox
         Me.CMB_InsulationDatabase = New RENVEVIAComboBox
         Me.TXT_InsulationThickness = New System.Windows.Forms.TextBox
-        Me.CMB_InsulationThicknessUnits = New SelteVel
+        Me.CMB_InsulationThicknessUnits = New UnitComboBox
         Me.LBL_WallThickness = New System.Windows.Forms.Label
         Me.LBL_NonCylinder2 = New System.Windows.Forms.Label
         Me.LBL_NonCylinder1 = New System.Windows.Forms.Label

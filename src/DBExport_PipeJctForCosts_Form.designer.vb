@@ -25,7 +25,7 @@ Partial Class DBExport_PipeJctForCosts_Form
         Me.BTN_Export = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.MNU_GridContextMenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
-        Me.GRD_DisplayOrder = New CodeBase.DradaVan()
+        Me.GRD_DisplayOrder = New CodeBase.RENVEVIAGrid()
         Me.pnlButtons = New System.Windows.Forms.Panel()
         CType(Me.GRD_DisplayOrder, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlButtons.SuspendLayout()
@@ -126,6 +126,6 @@ Partial Class DBExport_PipeJctForCosts_Form
     Friend WithEvents BTN_Export As System.Windows.Forms.Button
     Friend WithEvents BTN_Cancel As System.Windows.Forms.Button
     Friend WithEvents MNU_GridContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents GRD_DisplayOrder As CodeBase.DradaVan
+    Friend WithEvents GRD_DisplayOrder As CodeBase.RENVEVIAGrid
     Friend WithEvents pnlButtons As System.Windows.Forms.Panel
 End Class

@@ -18,17 +18,17 @@ Partial Class DBImport_Material_Form
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents CMB_NonCylinder1Units As CodeBase.SelteVel
-	Public WithEvents CMB_WallThicknessUnits As CodeBase.SelteVel
+	Public WithEvents CMB_NonCylinder1Units As CodeBase.UnitComboBox
+	Public WithEvents CMB_WallThicknessUnits As CodeBase.UnitComboBox
 	Public WithEvents CMB_Geometry As CodeBase.RENVEVIAComboBox
 	Public WithEvents TXT_Description As System.Windows.Forms.TextBox
 	Public WithEvents CMB_FrictionModel As CodeBase.RENVEVIAComboBox
-	Public WithEvents CMB_RoughnessUnits As CodeBase.SelteVel
+	Public WithEvents CMB_RoughnessUnits As CodeBase.UnitComboBox
 	Public WithEvents TXT_Roughness As System.Windows.Forms.TextBox
 	Public WithEvents CMB_SeparationType As CodeBase.RENVEVIAComboBox
 	Public WithEvents BTN_Close As System.Windows.Forms.Button
 	Public WithEvents BTN_Import As System.Windows.Forms.Button
-	Public WithEvents CMB_DiameterUnits As CodeBase.SelteVel
+	Public WithEvents CMB_DiameterUnits As CodeBase.UnitComboBox
 	Public WithEvents LBL_NonCylinder1 As System.Windows.Forms.Label
 	Public WithEvents LBL_WallThickness As System.Windows.Forms.Label
 	Public WithEvents LBL_Geometry As System.Windows.Forms.Label
@@ -57,13 +57,13 @@ Partial Class DBImport_Material_Form
 		Me.LBL_Delimeter = New System.Windows.Forms.Label
 		Me.LBL_Instructions = New System.Windows.Forms.Label
 		Me.LBL_DiameterUnits = New System.Windows.Forms.Label
-		Me.CMB_NonCylinder1Units = New CodeBase.SelteVel
-		Me.CMB_WallThicknessUnits = New CodeBase.SelteVel
+		Me.CMB_NonCylinder1Units = New CodeBase.UnitComboBox
+		Me.CMB_WallThicknessUnits = New CodeBase.UnitComboBox
 		Me.CMB_Geometry = New CodeBase.RENVEVIAComboBox
 		Me.CMB_FrictionModel = New CodeBase.RENVEVIAComboBox
-		Me.CMB_RoughnessUnits = New CodeBase.SelteVel
+		Me.CMB_RoughnessUnits = New CodeBase.UnitComboBox
 		Me.CMB_SeparationType = New CodeBase.RENVEVIAComboBox
-		Me.CMB_DiameterUnits = New CodeBase.SelteVel
+		Me.CMB_DiameterUnits = New CodeBase.UnitComboBox
 		Me.CHK_HeaderRow = New System.Windows.Forms.CheckBox
 		Me.SuspendLayout()
 		Me.TXT_Description.AcceptsReturn = True

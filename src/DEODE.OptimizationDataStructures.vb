@@ -351,7 +351,7 @@ Partial Module SolveMod
             ' This is reset so the block numbers from ScenIndexForRow can be tracked again while
             ' rows are added.
             scenIndexRowRef = 0
-            .InitDradaVan(GlobalDeclarations.FORMOutput.Name, True)
+            .InitRENVEVIAGrid(GlobalDeclarations.FORMOutput.Name, True)
 
             'Loop thru data arrays and add each row that has at least one item
             For iRow = 1 To numScenAndPipeJctRows

@@ -11,7 +11,7 @@ Friend Class DataMappingForm
     Friend WithEvents CMB_Label As ComboBox
     Friend WithEvents LBL_Elevation As Label
     Friend WithEvents CMB_Elevation As ComboBox
-    Friend WithEvents CMB_ElevationUnits As SelteVel
+    Friend WithEvents CMB_ElevationUnits As UnitComboBox
     Friend WithEvents CHK_ApplyToOthers As CheckBox
     Friend WithEvents BTN_OK As Button
     Friend WithEvents BTN_Cancel As Button
@@ -29,7 +29,7 @@ Friend Class DataMappingForm
         Me.CMB_Label = New ComboBox()
         Me.LBL_Elevation = New Label()
         Me.CMB_Elevation = New ComboBox()
-        Me.CMB_ElevationUnits = New SelteVel()
+        Me.CMB_ElevationUnits = New UnitComboBox()
         Me.CHK_ApplyToOthers = New CheckBox()
         Me.BTN_OK = New Button()
         Me.BTN_Cancel = New Button()

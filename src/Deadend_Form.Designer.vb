@@ -30,17 +30,17 @@ Partial Class Deadend_Form
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-	Public WithEvents CMB_ElevationUnits As SelteVel
+	Public WithEvents CMB_ElevationUnits As UnitComboBox
 	Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
 	Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
 	Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
 	Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-	Public WithEvents CMB_InitialPressureUnits As SelteVel
+	Public WithEvents CMB_InitialPressureUnits As UnitComboBox
 	Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+	Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
 	Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
 	Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
 	Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
@@ -97,7 +97,7 @@ Partial Class Deadend_Form
 		Me.BTN_Help = New System.Windows.Forms.Button()
 		Me.TXT_JctNumber = New System.Windows.Forms.TextBox()
 		Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
-		Me.CMB_ElevationUnits = New SelteVel()
+		Me.CMB_ElevationUnits = New UnitComboBox()
 		Me.TXT_Elevation = New System.Windows.Forms.TextBox()
 		Me.TAB_Specs = New RENVEVIATab()
 		Me.TAB_Optional = New RENVEVIATabPage()
@@ -108,10 +108,10 @@ Partial Class Deadend_Form
 		Me.CHK_DisplayNumber = New System.Windows.Forms.CheckBox()
 		Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox()
 		Me.TXT_InitialPressure = New System.Windows.Forms.TextBox()
-		Me.CMB_InitialPressureUnits = New SelteVel()
+		Me.CMB_InitialPressureUnits = New UnitComboBox()
 		Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton()
 		Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton()
-		Me.CMB_InitialTemperatureUnits = New SelteVel()
+		Me.CMB_InitialTemperatureUnits = New UnitComboBox()
 		Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox()
 		Me.LBL_InitialPressure = New System.Windows.Forms.Label()
 		Me.LBL_InitialTemperature = New System.Windows.Forms.Label()

@@ -135,7 +135,7 @@ Friend Class Deadend_Form
             cCHK_ElevationSame = New CheckBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
@@ -145,12 +145,12 @@ Friend Class Deadend_Form
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -270,9 +270,9 @@ Friend Class Deadend_Form
             cTXT_UserBaseArea = New TextBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            cCMB_UserBaseAreaUnits = New SelteVel
+            cCMB_UserBaseAreaUnits = New UnitComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_BaseArea() As TextBox Implements Junction_Mod.iCommonJunctionForm.cTXT_BaseArea

@@ -5,7 +5,7 @@ Partial Class DesignAlertMgr_Form
     Friend WithEvents FRM_EditDA As System.Windows.Forms.GroupBox
     Public WithEvents CMB_AvailableDA As CodeBase.RENVEVIAComboBox
     Public WithEvents TXT_DAValue As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DAUnits As CodeBase.SelteVel
+    Public WithEvents CMB_DAUnits As CodeBase.UnitComboBox
     Friend WithEvents LBL_Name As System.Windows.Forms.Label
     Public WithEvents CMB_DAObjectType As CodeBase.RENVEVIAComboBox
     Friend WithEvents LBL_ObjectType As System.Windows.Forms.Label
@@ -33,7 +33,7 @@ Partial Class DesignAlertMgr_Form
     Friend WithEvents FRM_NewDesignAlert As GroupBox
     Friend WithEvents LBL_OutputParamName As Label
     Public WithEvents TXT_OutputValue As TextBox
-    Public WithEvents CMB_OutputUnits As SelteVel
+    Public WithEvents CMB_OutputUnits As UnitComboBox
     Public WithEvents TXT_OutputDAName As TextBox
     Friend WithEvents LBL_OutputDAName As Label
     Friend WithEvents ToolStripSeparator2 As ToolStripSeparator

@@ -226,7 +226,7 @@ Partial Module Dialog_Mod
     End Sub
     '====================================================================================================================
     'SaveOutputGrid
-    'Prints an DradaVan1 type object to a file.
+    'Prints an RENVEVIAGrid1 type object to a file.
     '====================================================================================================================
 
     Private Sub SaveOutputGrid(ByVal FileNum As Integer,

@@ -35,7 +35,7 @@ Partial Class DuctSize_Form
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.CMB_Schedule = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Units = New CodeBase.SelteVel()
+        Me.CMB_Units = New CodeBase.UnitComboBox()
         Me.FRM_Height = New System.Windows.Forms.GroupBox()
         Me.TXT_IncrHeight = New System.Windows.Forms.TextBox()
         Me.TXT_MinHeight = New System.Windows.Forms.TextBox()
@@ -288,7 +288,7 @@ Partial Class DuctSize_Form
     Friend WithEvents BTN_Cancel As System.Windows.Forms.Button
     Friend WithEvents BTN_OK As System.Windows.Forms.Button
     Friend WithEvents CMB_Schedule As CodeBase.RENVEVIAComboBox
-    Friend WithEvents CMB_Units As CodeBase.SelteVel
+    Friend WithEvents CMB_Units As CodeBase.UnitComboBox
     Friend WithEvents FRM_Height As System.Windows.Forms.GroupBox
     Friend WithEvents TXT_IncrHeight As System.Windows.Forms.TextBox
     Friend WithEvents TXT_MinHeight As System.Windows.Forms.TextBox

@@ -480,7 +480,7 @@ Partial Friend Class ExcelExportManager
     ''' Matches the grid cell's export type, object type, object index, parameter and units against
     ''' every existing export item.
     ''' </summary>
-    Friend Function ExportItemAlreadyExists(ByRef QuickGrid As DradaVan, Optional ByRef LocatedExportItemID As List(Of Integer) = Nothing)
+    Friend Function ExportItemAlreadyExists(ByRef QuickGrid As RENVEVIAGrid, Optional ByRef LocatedExportItemID As List(Of Integer) = Nothing)
 
         '' THIS SUB DICTATES HOW TO IDENTIFY IF A GIVEN TABLETAG / ROW / COLUMN INDEX ALREADY EXISTS IN THE DATA EXPORT MANAGER.
         '' IF AN EXPORT ITEM WITH THESE CHARACTERISTICS ALREADY EXISTS, IT RETURNS TRUE AND ADDS ITS ID TO LOCATEDEXPORTITEMID.

@@ -242,7 +242,7 @@ Partial Class ExcelExportManager_Form
         End Select
 
     End Function
-    Private Function GetGridRowsOrParametersCount(RowsOrParameters As String, Grid As DradaVan) As Integer
+    Private Function GetGridRowsOrParametersCount(RowsOrParameters As String, Grid As RENVEVIAGrid) As Integer
 
         ' The match is case-sensitive, and any value other than "Rows" or "Parameters" returns 0.
         Select Case RowsOrParameters

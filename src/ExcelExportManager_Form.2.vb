@@ -129,7 +129,7 @@ Partial Class ExcelExportManager_Form
 
     End Sub
     'This is called once the form is loaded.
-    Friend Sub SetInitialInfo(ByRef QuickGrid As DradaVan)
+    Friend Sub SetInitialInfo(ByRef QuickGrid As RENVEVIAGrid)
 
         SetInitialInfo()
 

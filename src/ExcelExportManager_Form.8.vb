@@ -92,7 +92,7 @@ Partial Friend Class ExcelExportManager_Form
     End Function
 
     'SHOULD REPLACE THIS WITH GETTING TAG INSTEAD OF PASSING GRID
-    Private Sub AddFromGrid(ByRef QuickGrid As DradaVan)
+    Private Sub AddFromGrid(ByRef QuickGrid As RENVEVIAGrid)
 
         Dim GridTableRow As Integer
         Dim MouseDownLocation As Integer = QuickGrid.MouseRow

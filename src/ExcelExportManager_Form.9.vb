@@ -10,7 +10,7 @@ Partial Friend Class ExcelExportManager_Form
     ''' Fills columns 5 and 6 of the last export row with the parameter name and display units.
     ''' These are taken from the cell last pressed in QuickGrid (MouseDownRow and MouseDownCol).
     ''' </summary>
-    Private Sub SetParamAndUnitsFromOutput(ByRef QuickGrid As DradaVan, ByVal ObjectType As ComponentData.objtypesEnum)
+    Private Sub SetParamAndUnitsFromOutput(ByRef QuickGrid As RENVEVIAGrid, ByVal ObjectType As ComponentData.objtypesEnum)
         Dim TempList As List(Of ExcelExportParameterInformation)
         Dim DisplayOrderArray() As ComponentData.OutputDisplayStruct
         Dim Iloop As Integer

@@ -11,7 +11,7 @@ Friend Class GISFileScalingUserControl
     Friend WithEvents TXT_GridPoints As TextBox
     Friend WithEvents LBL_ScalePoints As Label
     Friend WithEvents TXT_ScalePoints As TextBox
-    Friend WithEvents CMB_Units As SelteVel
+    Friend WithEvents CMB_Units As UnitComboBox
     Friend WithEvents BTN_OK As Button
     Friend WithEvents BTN_Cancel As Button
 
@@ -27,7 +27,7 @@ Friend Class GISFileScalingUserControl
         Me.TXT_GridPoints = New TextBox()
         Me.LBL_ScalePoints = New Label()
         Me.TXT_ScalePoints = New TextBox()
-        Me.CMB_Units = New SelteVel()
+        Me.CMB_Units = New UnitComboBox()
         Me.BTN_OK = New Button()
         Me.BTN_Cancel = New Button()
         Me.SuspendLayout()

@@ -17,8 +17,8 @@ Partial Class GeneralComponent_Form
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton

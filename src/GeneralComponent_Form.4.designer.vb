@@ -13,7 +13,7 @@ Partial Class GeneralComponent_Form
         Me.TIM_ButtonFlash = New System.Windows.Forms.Timer(components)
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox
         Me.TXT_Elevation = New System.Windows.Forms.TextBox
-        Me.CMB_ElevationUnits = New CodeBase.SelteVel
+        Me.CMB_ElevationUnits = New CodeBase.UnitComboBox
         Me.TXT_ElevationOut = New System.Windows.Forms.TextBox
         Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox
         Me.LBL_ElevationIn = New System.Windows.Forms.Label
@@ -33,7 +33,7 @@ Partial Class GeneralComponent_Form
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox
         Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox
-        Me.CMB_RestrictedAreaUnits = New CodeBase.SelteVel
+        Me.CMB_RestrictedAreaUnits = New CodeBase.UnitComboBox
         Me.FRM_LossModel = New System.Windows.Forms.GroupBox
         Me.BTN_Constants = New System.Windows.Forms.Button
         Me.OPT_Loss_KConstant = New System.Windows.Forms.RadioButton
@@ -41,7 +41,7 @@ Partial Class GeneralComponent_Form
         Me.FRM_BaseAreaType = New System.Windows.Forms.GroupBox
         Me.CMB_BaseAreaType = New CodeBase.RENVEVIAComboBox
         Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox
-        Me.CMB_UserBaseAreaUnits = New CodeBase.SelteVel
+        Me.CMB_UserBaseAreaUnits = New CodeBase.UnitComboBox
         Me.TXT_Loss = New System.Windows.Forms.TextBox
         Me.TAB_Curve = New CodeBase.RENVEVIATab
         Me.TAB_LossMultipliers = New CodeBase.RENVEVIATabPage
@@ -59,7 +59,7 @@ Partial Class GeneralComponent_Form
         Me.GRD_LossMultiplier = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Me.LBL_OptionalColor = New System.Windows.Forms.Label
         Me.LBL_MultiplierDiameterUnits = New System.Windows.Forms.Label
-        Me.CMB_MultiplierDiameterUnits = New CodeBase.SelteVel
+        Me.CMB_MultiplierDiameterUnits = New CodeBase.UnitComboBox
         Me.BTN_GetNominalID = New System.Windows.Forms.Button
         Me.TXT_Check = New System.Windows.Forms.TextBox
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button
@@ -86,8 +86,8 @@ Partial Class GeneralComponent_Form
         Me.CHK_DisplayNumber = New System.Windows.Forms.CheckBox
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox
-        Me.CMB_InitialPressureUnits = New CodeBase.SelteVel
-        Me.CMB_InitialTemperatureUnits = New CodeBase.SelteVel
+        Me.CMB_InitialPressureUnits = New CodeBase.UnitComboBox
+        Me.CMB_InitialTemperatureUnits = New CodeBase.UnitComboBox
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton

@@ -28,7 +28,7 @@ Partial Class GeneralComponent_Form
 
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -48,7 +48,7 @@ Partial Class GeneralComponent_Form
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As UnitComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Constants As System.Windows.Forms.Button
     Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
@@ -56,7 +56,7 @@ Partial Class GeneralComponent_Form
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
     Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As UnitComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
@@ -65,7 +65,7 @@ Partial Class GeneralComponent_Form
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
-    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents CMB_MultiplierDiameterUnits As UnitComboBox
     Public WithEvents TAB_LossMultipliers As RENVEVIATabPage
     Public WithEvents LBL_MaxAxis As Label
     Public WithEvents TXT_MaxAxisValue As TextBox

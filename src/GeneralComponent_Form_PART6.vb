@@ -191,7 +191,7 @@ Partial Class GeneralComponent_Form
     End Property
 
 
-    ReadOnly Property cCMB_ElevationUnits As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -204,13 +204,13 @@ Partial Class GeneralComponent_Form
         End Get
     End Property
 
-    ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -367,7 +367,7 @@ Partial Class GeneralComponent_Form
         End Get
     End Property
 
-    ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -475,11 +475,11 @@ Partial Class GeneralComponent_Form
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits As SelteVel Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits As UnitComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return CMB_MultiplierDiameterUnits
         End Get
-        Set(value As SelteVel)
+        Set(value As UnitComboBox)
             ' Assigning here replaces only the field reference. The combo box already on the form
             ' stays in its Controls collection.
             CMB_MultiplierDiameterUnits = value

@@ -30,7 +30,7 @@ Partial Class General_GridInfo_Form
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.mCopy = New System.Windows.Forms.ToolStripMenuItem()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
-        Me.GRD_Info = New DradaVan()
+        Me.GRD_Info = New RENVEVIAGrid()
         Me.PNL_AllNoneInvert = New AFTPanel()
         Me.BTN_EditInfoGrid = New AFTButtonSplit()
         Me.LBL_Info = New System.Windows.Forms.Label()
@@ -330,7 +330,7 @@ Partial Class General_GridInfo_Form
     Friend WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents IMG_Question As System.Windows.Forms.PictureBox
     Public WithEvents LBL_Question As System.Windows.Forms.Label
-    Friend WithEvents GRD_Info As DradaVan
+    Friend WithEvents GRD_Info As RENVEVIAGrid
     Friend WithEvents PNL_AllNoneInvert As AFTPanel
     Friend WithEvents BTN_SelectNone As System.Windows.Forms.Button
     Friend WithEvents BTN_SelectAll As System.Windows.Forms.Button

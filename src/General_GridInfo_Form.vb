@@ -160,7 +160,7 @@ Public Class General_GridInfo_Form
             .MergeCells = Classic.MergeSettings.flexMergeFree
             .AllowSorting = AllowSortingEnum.None
             .AllowResizing = AllowResizingEnum.None
-            .InitDradaVan(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
             .InitCellDataStructForRow(0)
 
             .RowHeight(0) = 40
@@ -498,7 +498,7 @@ Public Class General_GridInfo_Form
                         .MergeCells = Classic.MergeSettings.flexMergeFree
                         .AllowSorting = AllowSortingEnum.None
                         .AllowResizing = AllowResizingEnum.None
-                        .InitDradaVan(Me.Name, True)
+                        .InitRENVEVIAGrid(Me.Name, True)
                         .InitCellDataStructForRow(0)
 
                         .RowHeight(0) = 40

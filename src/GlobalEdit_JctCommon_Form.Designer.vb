@@ -21,12 +21,12 @@
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-	Public WithEvents CMB_ElevationUnits As SelteVel
+	Public WithEvents CMB_ElevationUnits As UnitComboBox
 	Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-	Public WithEvents CMB_InitialPressureUnits As SelteVel
+	Public WithEvents CMB_InitialPressureUnits As UnitComboBox
 	Public WithEvents OPT_InitialPressure As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_InitialHead As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+	Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
 	Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
 	Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
 	Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
@@ -79,9 +79,9 @@
 		Me.PNL_DesignAlerts = New System.Windows.Forms.Panel
 		Me.PNL_Notes = New System.Windows.Forms.Panel
 		Me.LST_DesignAlerts = New RENVEVIACheckedListBox()
-		Me.CMB_ElevationUnits = New SelteVel()
-		Me.CMB_InitialPressureUnits = New SelteVel()
-		Me.CMB_InitialTemperatureUnits = New SelteVel()
+		Me.CMB_ElevationUnits = New UnitComboBox()
+		Me.CMB_InitialPressureUnits = New UnitComboBox()
+		Me.CMB_InitialTemperatureUnits = New UnitComboBox()
 		Me.CMB_IconSize = New RENVEVIAComboBox()
 		Me.FRM_InitialPressure.SuspendLayout()
 		Me.FRM_Display.SuspendLayout()

@@ -513,7 +513,7 @@ Partial Friend Class GraphData_Form
         Dim UnitName As String
 
         Dim UnitSelected As String
-        Dim Parambox As RENVEVIAComboBox, unitbox As SelteVel
+        Dim Parambox As RENVEVIAComboBox, unitbox As UnitComboBox
         If eventSender Is cmb_ProfileParameters Then
             Parambox = cmb_ProfileParameters
             unitbox = cmb_ProfileYUnits

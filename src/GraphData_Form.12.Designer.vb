@@ -10,8 +10,8 @@ Partial Class GraphData_Form
     Public WithEvents txt_SystemFlowStart As Windows.Forms.TextBox
     Public WithEvents txt_SystemFlowEnd As Windows.Forms.TextBox
     Public WithEvents LBL_SystemFlowUnits As Windows.Forms.Label
-    Public WithEvents cmb_SystemYUnits As SelteVel
-    Public WithEvents cmb_SystemXUnits As SelteVel
+    Public WithEvents cmb_SystemYUnits As UnitComboBox
+    Public WithEvents cmb_SystemXUnits As UnitComboBox
     Public WithEvents chk_SystemValveStateChanges As Windows.Forms.CheckBox
     Public WithEvents cmb_SystemDataPoints As RENVEVIAComboBox
     Public WithEvents lbl_SystemDataPoints As Windows.Forms.Label

@@ -16,7 +16,7 @@ Partial Friend Class GraphData_Form
     ''' </summary>
     Private Sub cmb_TransientJunctionsParameter_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmb_TransientJunctionsParameter.SelectedIndexChanged, cmb_TransientJunctionsParameterY2.SelectedIndexChanged
         Dim Sender As RENVEVIAComboBox = eventSender
-        Dim UnitCombo As SelteVel
+        Dim UnitCombo As UnitComboBox
         If Sender Is cmb_TransientJunctionsParameter Then
             UnitCombo = cmb_TransientJunctionsYUnits
         Else
@@ -85,7 +85,7 @@ Partial Friend Class GraphData_Form
 24:     DirtyYAxis = True
 
         Dim PipeTransOutputUnitsY1 As String
-        Dim UnitCombo As SelteVel
+        Dim UnitCombo As UnitComboBox
 
 26:     If o Is cmb_TransientPipeParameters Then
             Sender = cmb_TransientPipeParameters
@@ -236,7 +236,7 @@ Partial Friend Class GraphData_Form
         Dim CurrentUnits As String
 
         Dim ParameterList As RENVEVIAComboBox
-        Dim UnitOnYAxis As SelteVel
+        Dim UnitOnYAxis As UnitComboBox
 
 
         If Sender Is cmb_XTSParameterY Then

@@ -55,10 +55,10 @@ Partial Class GraphData_Form
     Friend WithEvents pnl_TransientPipeY1 As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientPipeY2 As System.Windows.Forms.Panel
     Public WithEvents cmb_TransientPipeParametersY2 As RENVEVIAComboBox
-    Public WithEvents cmb_TransientPipeYUnitsY2 As SelteVel
+    Public WithEvents cmb_TransientPipeYUnitsY2 As UnitComboBox
     Friend WithEvents RenveviaTableLayout1 As RENVEVIATableLayout
     Friend WithEvents pnl_TransientJctY2 As System.Windows.Forms.Panel
     Public WithEvents cmb_TransientJunctionsParameterY2 As RENVEVIAComboBox
-    Public WithEvents cmb_TransientJunctionsY2Units As SelteVel
+    Public WithEvents cmb_TransientJunctionsY2Units As UnitComboBox
     Friend WithEvents pnl_TransientJctY1 As System.Windows.Forms.Panel
 End Class

@@ -7,11 +7,11 @@ Partial Class GraphData_Form
     Public WithEvents lbl_TransientJunctionsSelect As System.Windows.Forms.Label
     Friend WithEvents pnl_ProfileParameterY2 As System.Windows.Forms.Panel
     Public WithEvents cmb_ProfileParametersY2 As RENVEVIAComboBox
-    Public WithEvents cmb_ProfileY2Units As SelteVel
+    Public WithEvents cmb_ProfileY2Units As UnitComboBox
     Friend WithEvents pnl_ProfileParameterY1 As System.Windows.Forms.Panel
     Friend WithEvents pnl_XTSParameterY2 As System.Windows.Forms.Panel
     Public WithEvents cmb_XTSParameterY2 As RENVEVIAComboBox
-    Public WithEvents cmb_XTSY2Units As SelteVel
+    Public WithEvents cmb_XTSY2Units As UnitComboBox
     Friend WithEvents pnl_XTSParameterY As System.Windows.Forms.Panel
     Friend WithEvents tvw_TransientPipeParameters As GraphDataMultiGraph_Form
     Friend WithEvents tvw_TransientJunctionParameters As GraphDataMultiGraph_Form
@@ -20,7 +20,7 @@ Partial Class GraphData_Form
     Friend WithEvents Opt_ProfileAnimateOutput As System.Windows.Forms.RadioButton
     Friend WithEvents opt_ProfileAnimateNone As System.Windows.Forms.RadioButton
     Public WithEvents lbl_ProfileAnimationTimeUnits As System.Windows.Forms.Label
-    Friend WithEvents cmb_ProfileAnimationTimeUnits As SelteVel
+    Friend WithEvents cmb_ProfileAnimationTimeUnits As UnitComboBox
     Friend WithEvents pnl_GradelineAnimate As System.Windows.Forms.Panel
     Friend WithEvents OPT_GradelineAnimateSolver As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_GradelineAnimateOutput As System.Windows.Forms.RadioButton
@@ -28,7 +28,7 @@ Partial Class GraphData_Form
     Friend WithEvents pnl_GradelineMaxMin As System.Windows.Forms.Panel
     Public WithEvents chk_GradelineMin As System.Windows.Forms.CheckBox
     Public WithEvents chk_GradelineMax As System.Windows.Forms.CheckBox
-    Friend WithEvents cmb_GradelineAnimationTimeUnits As SelteVel
+    Friend WithEvents cmb_GradelineAnimationTimeUnits As UnitComboBox
     Public WithEvents lbl_GradelineAnimationTimeUnits As System.Windows.Forms.Label
     Public WithEvents lbl_TransientPipeSelectPipeStationsHeader As System.Windows.Forms.Label
     Friend WithEvents tl_TransientPipeTimes As System.Windows.Forms.TableLayoutPanel
@@ -40,7 +40,7 @@ Partial Class GraphData_Form
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Public WithEvents TextBox1 As System.Windows.Forms.TextBox
     Public WithEvents TextBox2 As System.Windows.Forms.TextBox
-    Public WithEvents cmb_YUnits_ForcesY2 As SelteVel
+    Public WithEvents cmb_YUnits_ForcesY2 As UnitComboBox
     Public WithEvents lbl_ForcesYUnitsY2 As System.Windows.Forms.Label
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Public WithEvents Button1 As System.Windows.Forms.Button

@@ -11,7 +11,7 @@ Partial Class GraphData_Form
     Friend WithEvents lbl_Stacked As Label
     Friend WithEvents tab_PFA As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents Panel9 As Panel
-    Public WithEvents cmb_PFAPressureUnits As SelteVel
+    Public WithEvents cmb_PFAPressureUnits As UnitComboBox
     Public WithEvents lbl_PFAPipeStationSelect As Label
     Public WithEvents pnl_PFAPipeStationSelected As Panel
     Public WithEvents lbl_PFAPipeStationSelectedStationHeader As Label
@@ -27,7 +27,7 @@ Partial Class GraphData_Form
     Public WithEvents btn_PFAPipeStationSelectAdd As Button
     Friend WithEvents pnl_PFAPipeStationSelectedList As Panel
     Public WithEvents lst_PFAPipeStationSelected As RENVEVIAListBox
-    Public WithEvents cmb_PFAFlowUnits As SelteVel
+    Public WithEvents cmb_PFAFlowUnits As UnitComboBox
     Public WithEvents lbl_PFAFlowUnits As Label
     Friend WithEvents mnuSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuGenerateToCSVFile As System.Windows.Forms.ToolStripMenuItem
@@ -42,10 +42,10 @@ Partial Class GraphData_Form
     Friend WithEvents tvw_PVSMultiPump As GraphDataMultiPump_Form
     Friend WithEvents tl_PVSTop As RENVEVIATableLayout
     Friend WithEvents pnl_PvSXUnits As Panel
-    Public WithEvents cmb_PvSXUnits As SelteVel
+    Public WithEvents cmb_PvSXUnits As UnitComboBox
     Friend WithEvents cmb_PVSFlowType As ComboBox
     Friend WithEvents pnl_PvSYUnits As Panel
-    Public WithEvents cmb_PvSYUnits As SelteVel
+    Public WithEvents cmb_PvSYUnits As UnitComboBox
     Friend WithEvents cmb_PvSPressureType As ComboBox
     Friend WithEvents lbl_PvSFlowType As Label
     Friend WithEvents lbl_PvSPressureType As Label

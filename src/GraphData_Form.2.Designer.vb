@@ -6,8 +6,8 @@ Partial Class GraphData_Form
     ' Transient System Page
     '----------------------
 
-    Public WithEvents cmb_XTSYUnits As SelteVel
-    Public WithEvents cmb_XTSXUnits As SelteVel
+    Public WithEvents cmb_XTSYUnits As UnitComboBox
+    Public WithEvents cmb_XTSXUnits As UnitComboBox
     Public WithEvents opt_XTSTimeRange_UserSpecified As RadioButton
     Public WithEvents opt_XTSTimeRange_AllTimes As RadioButton
     Public WithEvents txt_XTSTimeRangeStop As TextBox
@@ -26,8 +26,8 @@ Partial Class GraphData_Form
 
     ' Slurry System Page
     Public WithEvents chk_SlurryShowWaterCurve As CheckBox
-    Public WithEvents cmb_SlurryXUnits As SelteVel
-    Public WithEvents cmb_SlurryYUnits As SelteVel
+    Public WithEvents cmb_SlurryXUnits As UnitComboBox
+    Public WithEvents cmb_SlurryYUnits As UnitComboBox
     Public WithEvents cmb_SlurryFlowParameter As RENVEVIAComboBox
     Public WithEvents cmb_SlurryPressureParameter As RENVEVIAComboBox
     Public WithEvents txt_SlurryStart As TextBox
@@ -52,8 +52,8 @@ Partial Class GraphData_Form
     Public WithEvents opt_StartStoptimeForce_AllTimes As RadioButton
     Public WithEvents opt_StartStoptimeForce_UserSpecified As RadioButton
     Public WithEvents frm_TimeFrameForce As Panel
-    Public WithEvents cmb_XUnits_Forces As SelteVel
-    Public WithEvents cmb_YUnits_Forces As SelteVel
+    Public WithEvents cmb_XUnits_Forces As UnitComboBox
+    Public WithEvents cmb_YUnits_Forces As UnitComboBox
     Public WithEvents opt_DisplayPairs_ShowApplied As RadioButton
     Public WithEvents opt_DisplayPairs_ShowAll As RadioButton
     Public WithEvents btn_SelectGridPair_Invert As Button

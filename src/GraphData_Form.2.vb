@@ -92,8 +92,8 @@ Partial Friend Class GraphData_Form : Inherits System.Windows.Forms.Form
     Public WithEvents lbl_PvSDataPoints As System.Windows.Forms.Label
     Public WithEvents tab_PvS As DevExpress.XtraTab.XtraTabPage
     Public WithEvents tab_SystemCurve As DevExpress.XtraTab.XtraTabPage
-    Public WithEvents cmb_TransientPipeYUnits As CodeBase.SelteVel
-    Public WithEvents cmb_TransientPipeXUnits As CodeBase.SelteVel
+    Public WithEvents cmb_TransientPipeYUnits As CodeBase.UnitComboBox
+    Public WithEvents cmb_TransientPipeXUnits As CodeBase.UnitComboBox
     Public WithEvents lst_TransientPipeSections As CodeBase.RENVEVIAListBox
     Public WithEvents btn_TransientPipeSelectAddPipe As System.Windows.Forms.Button
     Public WithEvents btn_TransientPipeSelectRemovePipe As System.Windows.Forms.Button

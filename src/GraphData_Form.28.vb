@@ -91,7 +91,7 @@ Partial Friend Class GraphData_Form
     HelpSource.QuateBex(HelpSource.HelpEnum.Select_Graph_Data_Window).OpenHelpFile()
   End Sub
 
-  Public Sub LoadPipeTransientGraphComboBox(ByRef Combo As SelteVel, ByVal Index As Integer, ByVal Units As String)
+  Public Sub LoadPipeTransientGraphComboBox(ByRef Combo As UnitComboBox, ByVal Index As Integer, ByVal Units As String)
     Try
       ' A UnitType of -1 means the parameter has no units, so the combo is left untouched.
       If ComponentData.PipeTransOutputParams(Index).UnitType = -1 Then Exit Sub
@@ -109,7 +109,7 @@ Partial Friend Class GraphData_Form
     End Try
   End Sub
 
-  Friend Sub LoadJctTransientComboBox(ByRef Combo As SelteVel, ByVal Index As Integer, ByVal Units As String)
+  Friend Sub LoadJctTransientComboBox(ByRef Combo As UnitComboBox, ByVal Index As Integer, ByVal Units As String)
     ' Errors are suppressed only in EXE mode. Interactively, any exception goes to the caller,
     ' unlike the pipe version, which shows it.
     If EXE_Mode Then

@@ -290,7 +290,7 @@ Partial Module Graphics
             'Erase existing diagram
             .DiagramVR.Document.Clear()
             .DiagramVR.BackgroundImage = Nothing
-            .DiagramVR.DradaVanLineColor = FORMWorkspace.DiagramWS.DradaVanLineColor
+            .DiagramVR.RENVEVIAGridLineColor = FORMWorkspace.DiagramWS.RENVEVIAGridLineColor
             .DiagramVR.GridStyle = FORMWorkspace.DiagramWS.GridStyle
             .DiagramVR.GridCellSize = FORMWorkspace.DiagramWS.GridCellSize
             .DiagramVR.GridCellSizeHeight = FORMWorkspace.DiagramWS.GridCellSizeHeight

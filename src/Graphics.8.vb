@@ -984,12 +984,12 @@ Partial Module Graphics
     ''' <summary>
     ''' This function tells whether user's mouse pointer click location is inside the grid column and row region.
     ''' </summary>
-    ''' <param name="grd">The DradaVan itself.</param>
+    ''' <param name="grd">The RENVEVIAGrid itself.</param>
     ''' <param name="MouseX">X coordinate of the Mouse Pointer</param>
     ''' <param name="MouseY">Y Coordinate of the Mouse Pointer</param>
     ''' <returns>Boolean value based on the location of mouse pointer click inside the Grid column and row region.</returns>
     ''' <remarks></remarks>
-    Friend Function GridClickedInValidRegion(ByVal grd As DradaVan, ByVal MouseX As Integer, ByVal MouseY As Integer) As Boolean
+    Friend Function GridClickedInValidRegion(ByVal grd As RENVEVIAGrid, ByVal MouseX As Integer, ByVal MouseY As Integer) As Boolean
 
         With grd
             ' An empty grid has no cells, so any click counts as outside.

@@ -148,7 +148,7 @@ Partial Module Graphics
             Offset = New Size(4, 0)
         ElseIf TypeOf Control Is Label Then
             Offset = New Size(Control.Width - 4, 0)
-        ElseIf TypeOf Control Is SelteVel Then
+        ElseIf TypeOf Control Is UnitComboBox Then
             Offset = New Size(20, 0)
             ic.BackColor = Color.Transparent
         Else

@@ -416,7 +416,7 @@ Friend Class GroupManager
             .SelectedIndex = -1
         End With
     End Sub
-    Friend Sub FillGroupNameCombo(ByRef LocalCombo As SelteVel, Optional ByRef WorkingGroup As Integer = 0, Optional ByVal ShowOnlyGroupType As Group_Cls.grouptypeEnum = -1)
+    Friend Sub FillGroupNameCombo(ByRef LocalCombo As UnitComboBox, Optional ByRef WorkingGroup As Integer = 0, Optional ByVal ShowOnlyGroupType As Group_Cls.grouptypeEnum = -1)
         Dim CheckName As String
         If WorkingGroup > 0 Then
             CheckName = mvarGroup(WorkingGroup).GroupName

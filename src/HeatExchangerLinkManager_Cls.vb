@@ -345,7 +345,7 @@ Public Class HeatExchangerLinkManager_Cls
 
 #Region "Link Grid"
 
-    Friend Sub SetLinkGridAlignment(ByRef LocalGrid As DradaVan)
+    Friend Sub SetLinkGridAlignment(ByRef LocalGrid As RENVEVIAGrid)
 
         Dim int1 As Integer
         SetGridColAlignment(LocalGrid,
@@ -360,7 +360,7 @@ Public Class HeatExchangerLinkManager_Cls
 
     End Sub
 
-    Friend Sub FillLinkGrid(ByRef LocalGrid As DradaVan, ByVal MakeGridReadOnly As Boolean)
+    Friend Sub FillLinkGrid(ByRef LocalGrid As RENVEVIAGrid, ByVal MakeGridReadOnly As Boolean)
         Dim linkListToDisplay As New SortedList(Of Integer, String)
 
         LocalGrid.Cols = 3
@@ -404,8 +404,8 @@ Public Class HeatExchangerLinkManager_Cls
     End Sub
 
 
-    Private Sub SetupGridLinks(ByRef LocalGrid As DradaVan)
-        LocalGrid.InitDradaVan(FORMWorkspace.Name, False)
+    Private Sub SetupGridLinks(ByRef LocalGrid As RENVEVIAGrid)
+        LocalGrid.InitRENVEVIAGrid(FORMWorkspace.Name, False)
         With LocalGrid
 
             .Clear()
@@ -420,7 +420,7 @@ Public Class HeatExchangerLinkManager_Cls
     End Sub
 
     '.RowData is referenced to remember the row sort
-    Private Sub SetLinkGridColors(ByRef LocalGrid As DradaVan, ByRef Row As Integer)
+    Private Sub SetLinkGridColors(ByRef LocalGrid As RENVEVIAGrid, ByRef Row As Integer)
         Dim GreyRGB As Integer
         Dim GreyColor As System.Drawing.Color
 
@@ -444,7 +444,7 @@ Public Class HeatExchangerLinkManager_Cls
 
     End Sub
 
-    Friend Sub SizeLinkGrid(ByRef LocalGrid As DradaVan)
+    Friend Sub SizeLinkGrid(ByRef LocalGrid As RENVEVIAGrid)
 
         LocalGrid.AutoSizeCol(1)
         LocalGrid.AutoSizeCol(grdHeatExchangerLinkEnum.grdLinkColFathomJctTag, 20)

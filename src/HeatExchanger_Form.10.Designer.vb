@@ -4,7 +4,7 @@ Partial Class HeatExchanger_Form
     Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_SecondEvent As Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_SecondEvent As UnitComboBox
     Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_SecondEvent As Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
@@ -33,16 +33,16 @@ Partial Class HeatExchanger_Form
     Public WithEvents OPT_EstimatedOverallU As Windows.Forms.RadioButton
     Public WithEvents OPT_ConstantOverallU As Windows.Forms.RadioButton
     Public WithEvents OPT_VariableWithFlowOverallU As Windows.Forms.RadioButton
-    Public WithEvents CMB_MetalThicknessUnits As SelteVel
+    Public WithEvents CMB_MetalThicknessUnits As UnitComboBox
     Public WithEvents LBL_MetalThickness As Windows.Forms.Label
     Public WithEvents TXT_MetalThickness As Windows.Forms.TextBox
-    Public WithEvents CMB_ConductionCoefficientUnits As SelteVel
+    Public WithEvents CMB_ConductionCoefficientUnits As UnitComboBox
     Public WithEvents LBL_ConductionCoefficient As Windows.Forms.Label
     Public WithEvents TXT_ConductionCoefficient As Windows.Forms.TextBox
     Public WithEvents FRM_ReferenceConvectionCoefficient As Windows.Forms.GroupBox
     Public WithEvents LBL_RefMassFlow As Windows.Forms.Label
     Public WithEvents TXT_RefMassFlow As Windows.Forms.TextBox
-    Public WithEvents CMB_RefConvectionCoefficientUnits As SelteVel
+    Public WithEvents CMB_RefConvectionCoefficientUnits As UnitComboBox
     Public WithEvents LBL_RefConvectionCoefficient As Windows.Forms.Label
     Public WithEvents TXT_RefConvectionCoefficient As Windows.Forms.TextBox
     Public WithEvents LBL_ConstantOverallU As Windows.Forms.Label

@@ -9,13 +9,13 @@ Partial Class HeatExchanger_Form
     ''' </summary>
     Public WithEvents TXT_ConstantOverallU As TextBox
 
-    Public WithEvents CMB_ConstantOverallUUnits As SelteVel
+    Public WithEvents CMB_ConstantOverallUUnits As UnitComboBox
     ''' <summary>
     ''' Group of secondary fluid inputs: convection coefficient, flow rate, specific heat and inlet
     ''' temperature. Each text box is paired with its own unit combo.
     ''' </summary>
     Public WithEvents FRM_SecondaryFluidData As GroupBox
-    Public WithEvents CMB_SecondaryConvectionCoeffUnits As SelteVel
+    Public WithEvents CMB_SecondaryConvectionCoeffUnits As UnitComboBox
     Public WithEvents LBL_SecondaryConvectionCoeff As Label
     Public WithEvents TXT_SecondaryConvectionCoeff As TextBox
     ''' <summary>
@@ -24,13 +24,13 @@ Partial Class HeatExchanger_Form
     ''' </summary>
     Public WithEvents TXT_Thermal_FlowRate As TextBox
     Public WithEvents LBL_SecondInletTemp As Label
-    Public WithEvents CMB_ThermalUnits_FlowRate As SelteVel
+    Public WithEvents CMB_ThermalUnits_FlowRate As UnitComboBox
     Public WithEvents LBL_SecondSpecificHeat As Label
     Public WithEvents TXT_Thermal_SpecificHeat As TextBox
     Public WithEvents LBL_SecondFlowRate As Label
-    Public WithEvents CMB_ThermalUnits_SpecificHeat As SelteVel
+    Public WithEvents CMB_ThermalUnits_SpecificHeat As UnitComboBox
     Public WithEvents TXT_Thermal_InletTemperature As TextBox
-    Public WithEvents CMB_ThermalUnits_InletTemperature As SelteVel
+    Public WithEvents CMB_ThermalUnits_InletTemperature As UnitComboBox
 
     ''' <summary>
     ''' Reynolds ratio exponent and reference viscosity inputs. CMB_RefMassFlowUnits is declared
@@ -38,8 +38,8 @@ Partial Class HeatExchanger_Form
     ''' </summary>
     Public WithEvents LBL_ReynoldsRatioExponent As Label
     Public WithEvents TXT_ReynoldsRatioExponent As TextBox
-    Public WithEvents CMB_RefDynamicViscosityUnits As SelteVel
-    Public WithEvents CMB_RefMassFlowUnits As SelteVel
+    Public WithEvents CMB_RefDynamicViscosityUnits As UnitComboBox
+    Public WithEvents CMB_RefMassFlowUnits As UnitComboBox
     Public WithEvents LBL_RefDynamicViscosity As Label
     Public WithEvents TXT_RefDynamicViscosity As TextBox
     ''' <summary>
@@ -140,7 +140,7 @@ Partial Class HeatExchanger_Form
             Return CHK_ElevationSame
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -150,12 +150,12 @@ Partial Class HeatExchanger_Form
             Return CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -296,7 +296,7 @@ Partial Class HeatExchanger_Form
             Return TXT_UserBaseArea
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -459,7 +459,7 @@ Partial Class HeatExchanger_Form
             Return TXT_EventValue_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits_FirstEvent
         End Get
@@ -537,7 +537,7 @@ Partial Class HeatExchanger_Form
             Return TXT_EventValue_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get

@@ -132,11 +132,11 @@ Partial Friend Class HeatExchanger_Form
 		End Get
 	End Property
 
-	Public Property cCMB_MultiplierDiameterUnits() As SelteVel Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+	Public Property cCMB_MultiplierDiameterUnits() As UnitComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
 		Get
 			cCMB_MultiplierDiameterUnits = CMB_MultiplierDiameterUnits
 		End Get
-		Set(ByVal Value As SelteVel)
+		Set(ByVal Value As UnitComboBox)
 			CMB_MultiplierDiameterUnits = Value
 		End Set
 	End Property

@@ -42,7 +42,7 @@ Partial Class HeatExchanger_Form
     Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_FirstEvent As UnitComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
     Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox

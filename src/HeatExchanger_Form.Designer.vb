@@ -18,14 +18,14 @@ Partial Class HeatExchanger_Form
     Public WithEvents FRM_FrictionDatabase As System.Windows.Forms.GroupBox
     Public WithEvents CMB_FrictionType As RENVEVIAComboBox
     Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FrictionUnits As SelteVel
+    Public WithEvents CMB_FrictionUnits As UnitComboBox
     Public WithEvents BTN_LoadDefaultFrictionDataSet As System.Windows.Forms.Button
     Public WithEvents FRM_Friction As System.Windows.Forms.GroupBox
     Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
     Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents CMB_MultiplierDiameterUnits As UnitComboBox
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
@@ -44,8 +44,8 @@ Partial Class HeatExchanger_Form
     Public WithEvents CHK_HeatTransferSecondary As System.Windows.Forms.CheckBox
     Public WithEvents CMB_HeatTransferSecondary As RENVEVIAComboBox
     Public WithEvents TXT_Thermal_ControlledOutletTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ThermalUnits_ControlledOutletTemperature As SelteVel
-    Public WithEvents CMB_ThermalUnits_HeatTransferArea As SelteVel
+    Public WithEvents CMB_ThermalUnits_ControlledOutletTemperature As UnitComboBox
+    Public WithEvents CMB_ThermalUnits_HeatTransferArea As UnitComboBox
     Public WithEvents TXT_Thermal_HeatTransferArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ThermalUnits_HeatFlowIn As SelteVel
+    Public WithEvents CMB_ThermalUnits_HeatFlowIn As UnitComboBox
 End Class

@@ -33,7 +33,7 @@ Partial Friend Class HeatExchanger_Form
 
   Public WithEvents TIM_ButtonFlash As Timer
   Public WithEvents TXT_Elevation As TextBox
-  Public WithEvents CMB_ElevationUnits As SelteVel
+  Public WithEvents CMB_ElevationUnits As UnitComboBox
   Public WithEvents TXT_ElevationOut As TextBox
   Public WithEvents CHK_ElevationSame As CheckBox
   Public WithEvents LBL_ElevationIn As Label
@@ -56,7 +56,7 @@ Partial Friend Class HeatExchanger_Form
 
   Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
   Public WithEvents TXT_UserBaseArea As TextBox
-  Public WithEvents CMB_UserBaseAreaUnits As SelteVel
+  Public WithEvents CMB_UserBaseAreaUnits As UnitComboBox
   Public WithEvents FRM_BaseAreaType As GroupBox
 
   Public WithEvents BTN_Constants As Button
@@ -69,10 +69,10 @@ Partial Friend Class HeatExchanger_Form
   Public WithEvents CMB_Size As RENVEVIAComboBox
   Public WithEvents CMB_Type As RENVEVIAComboBox
   Public WithEvents TXT_InnerDiameter As TextBox
-  Public WithEvents CMB_InnerDiameterUnits As SelteVel
+  Public WithEvents CMB_InnerDiameterUnits As UnitComboBox
 
   Public WithEvents TXT_Length As TextBox
-  Public WithEvents CMB_LengthUnits As SelteVel
+  Public WithEvents CMB_LengthUnits As UnitComboBox
 
   Public WithEvents TXT_NumTubes As TextBox
   Public WithEvents TXT_NumPasses As TextBox

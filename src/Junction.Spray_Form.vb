@@ -72,29 +72,29 @@ Partial Friend Class Spray_Form
     Public WithEvents BTN_Help As Button
     Public WithEvents TXT_JctNumber As TextBox
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_Elevation As TextBox
     Public WithEvents FRM_Elevation As GroupBox
-    Public WithEvents CMB_SprinklerPressureUnits As SelteVel
+    Public WithEvents CMB_SprinklerPressureUnits As UnitComboBox
     Public WithEvents OPT_Geometry_Sparger As RadioButton
     Public WithEvents OPT_Geometry_SprayNozzle As RadioButton
     Public WithEvents FRM_Geometry As GroupBox
-    Public WithEvents CMB_BackTemperatureUnits As SelteVel
+    Public WithEvents CMB_BackTemperatureUnits As UnitComboBox
     Public WithEvents TXT_BackTemperature As TextBox
     Public WithEvents TXT_BackPressure As TextBox
-    Public WithEvents CMB_BackPressureUnits As SelteVel
+    Public WithEvents CMB_BackPressureUnits As UnitComboBox
     Public WithEvents OPT_BackPressureType_Head As RadioButton
     Public WithEvents OPT_BackPressureType_Pressure As RadioButton
     Public WithEvents LBL_BackPressure As Label
     Public WithEvents LBL_BackTemperature As Label
     Public WithEvents FRM_ExitValve As GroupBox
     Public WithEvents TXT_SpargerHoles As TextBox
-    Public WithEvents CMB_FlowAreaUnits As SelteVel
+    Public WithEvents CMB_FlowAreaUnits As UnitComboBox
     Public WithEvents BTN_Constants As Button
     Public WithEvents OPT_Loss_KFireSprinkler As RadioButton
     Public WithEvents OPT_Loss_CdSpray As RadioButton
     Public WithEvents FRM_LossModel As GroupBox
-    Public WithEvents CMB_SprinklerFlowUnits As SelteVel
+    Public WithEvents CMB_SprinklerFlowUnits As UnitComboBox
     Public WithEvents LBL_MaxAxis As Label
     Public WithEvents BTN_UpdateGraph As Button
     Public WithEvents TXT_MaxAxisValue As TextBox

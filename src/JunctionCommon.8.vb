@@ -238,7 +238,7 @@ Partial Friend Class JunctionCommon
     ''' cells, value then unit, so every branch must append the same number of tabs to keep later
     ''' columns aligned.
     ''' </summary>
-    Public Sub FillMDGrid(ByRef LocalJctType As Integer, ByRef GridRow As Integer, ByRef LocalGrid As DradaVan, ByVal RowFill As Integer, Optional ByRef ScenarioName As String = "")
+    Public Sub FillMDGrid(ByRef LocalJctType As Integer, ByRef GridRow As Integer, ByRef LocalGrid As RENVEVIAGrid, ByVal RowFill As Integer, Optional ByRef ScenarioName As String = "")
         Dim GridString As New StringBuilder
         If GlobalDeclarations.EXE_Mode Then
             On Error Resume Next

@@ -368,7 +368,7 @@ Partial Module Junction_Mod
     Public Sub ChkSpecWinPress(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As RENVEVIAComboBox, ByRef Description As String, ByRef ErrorsExist As Boolean, Optional ByRef ZeroPressureAllowed As Boolean = True)
         'Do nothing!
     End Sub
-    Public Sub ChkSpecWinPress(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As SelteVel, ByRef Description As String, ByRef ErrorsExist As Boolean, Optional ByRef ZeroPressureAllowed As Boolean = True)
+    Public Sub ChkSpecWinPress(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As UnitComboBox, ByRef Description As String, ByRef ErrorsExist As Boolean, Optional ByRef ZeroPressureAllowed As Boolean = True)
         'Do nothing!
     End Sub
 

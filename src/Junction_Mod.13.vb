@@ -316,12 +316,12 @@ Partial Module Junction_Mod
         Property cJumpToPipeIndex As Integer
         Property cJumpToJctIndex As Integer
         ReadOnly Property cTXT_Elevation As TextBox
-        ReadOnly Property cCMB_ElevationUnits As SelteVel
+        ReadOnly Property cCMB_ElevationUnits As UnitComboBox
         ReadOnly Property cCHK_ElevationSame As CheckBox
         ReadOnly Property cTXT_InitialPressure As TextBox
-        ReadOnly Property cCMB_InitialPressureUnits As SelteVel
+        ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox
         ReadOnly Property cTXT_InitialTemperature As TextBox
-        ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel
+        ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox
         ReadOnly Property cTXT_ElevationOut As TextBox
         ReadOnly Property cCMB_IconSize As RENVEVIAComboBox
         ReadOnly Property cTXT_Notes As TextBox
@@ -357,7 +357,7 @@ Partial Module Junction_Mod
 
         ReadOnly Property cCMB_BaseAreaType As RENVEVIAComboBox
         ReadOnly Property cTXT_UserBaseArea As TextBox
-        ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel
+        ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox
         ReadOnly Property cTXT_BaseArea As TextBox
 
         ReadOnly Property cLBL_ConnectedPipe_Upstream As Label
@@ -379,9 +379,9 @@ Partial Module Junction_Mod
         ReadOnly Property cFRM_FillingDrainingVentProperties As GroupBox
         ReadOnly Property cCHK_FillingDrainingVentProperties As CheckBox
         ReadOnly Property cTXT_FillingDrainingGasCdA As TextBox
-        ReadOnly Property cCMB_FillingDrainingGasCdAUnits As SelteVel
+        ReadOnly Property cCMB_FillingDrainingGasCdAUnits As UnitComboBox
         ReadOnly Property cTXT_FillingDrainingGasTemperature As TextBox
-        ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits As SelteVel
+        ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits As UnitComboBox
 
 
     End Interface
@@ -408,7 +408,7 @@ Partial Module Junction_Mod
     Friend Interface iSpecWinOptimization
         ReadOnly Property cGRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Property cLBL_OptionalColor As Label
-        Property cCMB_MultiplierDiameterUnits As SelteVel
+        Property cCMB_MultiplierDiameterUnits As UnitComboBox
         Property cLBL_ConnectedPipe_Upstream As Label
     End Interface
 

@@ -334,7 +334,7 @@ Partial Module Junction_Mod
             End If
         End With
     End Sub
-    Friend Sub SetLastElevationData(ByRef ElevCombo As SelteVel, ByRef ElevText As TextBox)
+    Friend Sub SetLastElevationData(ByRef ElevCombo As UnitComboBox, ByRef ElevText As TextBox)
         Dim Flag As Boolean
         With ParameterData
             If .ElevationSpecified = 2 Then  'Set elevation to default value

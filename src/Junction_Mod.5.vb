@@ -371,7 +371,7 @@ ErrorsFound:
     End Sub
 
     'NOTE: This sub now handles both standard pressure or static pressure inputs
-    Public Sub CheckSpecWinPressure(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As SelteVel, ByRef Description As String, ByRef ErrorsExist As Boolean, ByRef ValueIsPressure As Boolean)
+    Public Sub CheckSpecWinPressure(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As UnitComboBox, ByRef Description As String, ByRef ErrorsExist As Boolean, ByRef ValueIsPressure As Boolean)
         Dim Msg As String
         Dim AbsPressure As Single
         Dim TempPrsVal As Single
@@ -416,7 +416,7 @@ ErrorsFound:
         End With
         ErrorsExist = True
     End Sub
-    Friend Function ValidateSpecWinPressure(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As SelteVel, ByRef Description As String, ByRef ValueIsPressure As Boolean) As String
+    Friend Function ValidateSpecWinPressure(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As UnitComboBox, ByRef Description As String, ByRef ValueIsPressure As Boolean) As String
         ' Returns the error text for an icon tooltip, or Nothing when the entry is empty or valid.
         ' The box text is never rewritten here.
         Dim AbsPressure As Single
@@ -446,7 +446,7 @@ ErrorsFound:
         Return Nothing
     End Function
 
-    Public Sub CheckSpecWinPressure(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As SelteVel, ByRef Description As String, ByRef ErrorsExist As Boolean, ByRef ValueIsPressure As Boolean, ByRef Message As String)
+    Public Sub CheckSpecWinPressure(ByRef TXT_Pressure As System.Windows.Forms.TextBox, ByRef CMB_PressureUnits As UnitComboBox, ByRef Description As String, ByRef ErrorsExist As Boolean, ByRef ValueIsPressure As Boolean, ByRef Message As String)
         ' This is the silent variant. Message is emptied first, so an empty Message after return
         ' means the entry passed. No box is shown and focus is not moved, but the entry is still
         ' selected.
@@ -490,7 +490,7 @@ ErrorsFound:
     End Sub
 
 
-    Public Sub CheckSpecWinTemperature(ByRef TXT_Temperature As System.Windows.Forms.TextBox, ByRef CMB_TemperatureUnits As SelteVel, ByRef ErrorsExist As Boolean, Optional ShowMessageBox As Boolean = True, Optional ByRef ReturnMessage As String = "")
+    Public Sub CheckSpecWinTemperature(ByRef TXT_Temperature As System.Windows.Forms.TextBox, ByRef CMB_TemperatureUnits As UnitComboBox, ByRef ErrorsExist As Boolean, Optional ShowMessageBox As Boolean = True, Optional ByRef ReturnMessage As String = "")
         ' With ShowMessageBox False, the message goes to ReturnMessage instead of a box and focus
         ' is not moved. The entry is still selected and ErrorsExist is still set.
         Dim Msg As String
@@ -539,7 +539,7 @@ ErrorsFound:
         ErrorsExist = True
     End Sub
 
-    Friend Function ValidateSpecWinTemperature(ByRef TXT_Temperature As System.Windows.Forms.TextBox, ByRef CMB_TemperatureUnits As SelteVel) As String
+    Friend Function ValidateSpecWinTemperature(ByRef TXT_Temperature As System.Windows.Forms.TextBox, ByRef CMB_TemperatureUnits As UnitComboBox) As String
         ' Returns the error text for an icon tooltip, or Nothing when the entry is empty or valid.
         ' The box is not rewritten.
         Dim AbsTemperature As Single
@@ -560,7 +560,7 @@ ErrorsFound:
         Return Nothing
     End Function
 
-    Public Sub CheckSpecWinEnthalpy(ByRef TXT_Enthalpy As System.Windows.Forms.TextBox, ByRef CMB_EnthalpyUnits As SelteVel, ByRef ErrorsExist As Boolean)
+    Public Sub CheckSpecWinEnthalpy(ByRef TXT_Enthalpy As System.Windows.Forms.TextBox, ByRef CMB_EnthalpyUnits As UnitComboBox, ByRef ErrorsExist As Boolean)
         Dim Msg As String
         Dim AbsEnthalpy As Single
         Dim TempEnthalpyVal As Single
@@ -594,7 +594,7 @@ ErrorsFound:
         End With
         ErrorsExist = True
     End Sub
-    Friend Function ValidateSpecWinEnthalpy(ByRef TXT_Enthalpy As System.Windows.Forms.TextBox, ByRef CMB_EnthalpyUnits As SelteVel) As String
+    Friend Function ValidateSpecWinEnthalpy(ByRef TXT_Enthalpy As System.Windows.Forms.TextBox, ByRef CMB_EnthalpyUnits As UnitComboBox) As String
         ' Returns the error text for an icon tooltip, or Nothing when the entry is empty or valid.
         ' The box is not rewritten.
         Dim AbsEnthalpy As Single

@@ -251,7 +251,7 @@ Partial Module Junction_Mod
 
     End Sub
 
-    Public Sub LoadElevationData(ByRef Elev_Text As TextBox, ByRef Elev_Units As SelteVel, ByRef JctElv As Single, ByRef JctElvUnits As String)
+    Public Sub LoadElevationData(ByRef Elev_Text As TextBox, ByRef Elev_Units As UnitComboBox, ByRef JctElv As Single, ByRef JctElvUnits As String)
         'This routine will load the specified elevation value and units.
         'If units do not exist, default section units are used.  If a value does
         'not exist, a blank is displayed.
@@ -279,7 +279,7 @@ Partial Module Junction_Mod
 
     End Sub
 
-    Public Sub LoadFlowRateUnits(ByVal Index As Integer, ByRef CMB_FlowUnits As SelteVel)
+    Public Sub LoadFlowRateUnits(ByVal Index As Integer, ByRef CMB_FlowUnits As UnitComboBox)
         'This routine will load the specified flow value and prefered units, 
         'if the unit is in the list.
         'Index = 0: Volumetric
@@ -317,7 +317,7 @@ Partial Module Junction_Mod
 
     End Sub
 
-    Public Sub LoadInitialPressureUnits(ByVal Index As Integer, ByRef CMB_InitialPressureUnits As SelteVel, Optional ByRef OnlyAbsolute As Boolean = False)
+    Public Sub LoadInitialPressureUnits(ByVal Index As Integer, ByRef CMB_InitialPressureUnits As UnitComboBox, Optional ByRef OnlyAbsolute As Boolean = False)
         'This routine will load the specified pressure value and prefered units, 
         'if the unit is in the list.
         'Index = 0: Head

@@ -38,7 +38,7 @@ Partial Friend Class TeeWye_Form
         MyBase.Dispose(Disposing)
     End Sub
 
-    Public WithEvents CMB_ElevationUnits As CodeBase.SelteVel
+    Public WithEvents CMB_ElevationUnits As CodeBase.UnitComboBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
     Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
     Public WithEvents BTN_Left As System.Windows.Forms.Button

@@ -28,8 +28,8 @@ Partial Module Junction_Mod
         ReadOnly Property cCMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
         ReadOnly Property cCMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
         ReadOnly Property cCMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventValueUnits_FirstEvent As SelteVel
-        ReadOnly Property cCMB_EventValueUnits_SecondEvent As SelteVel
+        ReadOnly Property cCMB_EventValueUnits_FirstEvent As UnitComboBox
+        ReadOnly Property cCMB_EventValueUnits_SecondEvent As UnitComboBox
         ReadOnly Property cCMB_TransientModel As RENVEVIAComboBox
         ReadOnly Property cFRM_EventTab_First As Panel
         ReadOnly Property cFRM_EventTab_Second As Panel

@@ -35,7 +35,7 @@ Partial Class MDIControls_Form
         Me.tbPipeAnimation = New DevExpress.XtraTab.XtraTabPage()
         Me.tbLayers = New DevExpress.XtraTab.XtraTabPage()
         Me.tbSelection = New DevExpress.XtraTab.XtraTabPage()
-        Me.GRD_Selection = New CodeBase.DradaVan()
+        Me.GRD_Selection = New CodeBase.RENVEVIAGrid()
         Me.tabBottom = New DevExpress.XtraTab.XtraTabControl()
         Me.tbOverview = New DevExpress.XtraTab.XtraTabPage()
         Me.tbChecklist = New DevExpress.XtraTab.XtraTabPage()
@@ -476,5 +476,5 @@ Partial Class MDIControls_Form
     Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
     Friend WithEvents tbLayers As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents tbSelection As DevExpress.XtraTab.XtraTabPage
-    Friend WithEvents GRD_Selection As CodeBase.DradaVan
+    Friend WithEvents GRD_Selection As CodeBase.RENVEVIAGrid
 End Class

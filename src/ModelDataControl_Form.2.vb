@@ -107,7 +107,7 @@ Partial Class ModelDataControl_Form
 
 		With GRD_DataChangeFormat
 			.Clear()
-			.InitDradaVan(Me.Name, True)
+			.InitRENVEVIAGrid(Me.Name, True)
 			Dim x As Integer
 			For x = 0 To 2
 				.TEXTMATRIX(0, x) = "Param #" & ToSTR(x + 1)

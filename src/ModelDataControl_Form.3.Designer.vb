@@ -58,7 +58,7 @@ Partial Class ModelDataControl_Form
         Me.OPT_GridHeaderColor = New System.Windows.Forms.RadioButton
         Me.OPT_GridHeaderBW = New System.Windows.Forms.RadioButton
         Me.FRM_DataChange = New System.Windows.Forms.GroupBox
-        Me.GRD_DataChangeFormat = New DradaVan
+        Me.GRD_DataChangeFormat = New RENVEVIAGrid
         Me.BTN_SelectHighlightColor = New System.Windows.Forms.Button
         Me.CMB_DataChangeType = New RENVEVIAComboBox
         Me.LBL_DataChangeType = New System.Windows.Forms.Label

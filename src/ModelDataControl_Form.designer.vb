@@ -34,7 +34,7 @@ Partial Class ModelDataControl_Form
     Public WithEvents FRA_ShowPipes As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents TAB_ShowSelected As CodeBase.RENVEVIATabPage
-    Public WithEvents GRD_DataChangeFormat As CodeBase.DradaVan
+    Public WithEvents GRD_DataChangeFormat As CodeBase.RENVEVIAGrid
     Public WithEvents BTN_SelectHighlightColor As System.Windows.Forms.Button
     Public WithEvents CMB_DataChangeType As RENVEVIAComboBox
     Public WithEvents LBL_DataChangeType As System.Windows.Forms.Label

@@ -22,12 +22,12 @@ Partial Class ModelData_Form
 	Public WithEvents LST_JctRawData As System.Windows.Forms.ListBox
 	Public WithEvents LST_GeneralGSC As System.Windows.Forms.ListBox
 	Public WithEvents LST_JunctionTransientInput As System.Windows.Forms.ListBox
-	Public WithEvents GRD_PipeInput As DradaVan
-    Public WithEvents GRD_PipeLossInput As DradaVan
+	Public WithEvents GRD_PipeInput As RENVEVIAGrid
+    Public WithEvents GRD_PipeLossInput As RENVEVIAGrid
     Public WithEvents LST_GeneralNotes As System.Windows.Forms.ListBox
 	Public WithEvents LST_PipeDetail As System.Windows.Forms.ListBox
 	Public WithEvents LST_GeneralInput As System.Windows.Forms.ListBox
-	Public WithEvents GRD_PipeElevation As DradaVan
+	Public WithEvents GRD_PipeElevation As RENVEVIAGrid
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
@@ -40,15 +40,15 @@ Partial Class ModelData_Form
         Me.lblmid = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.LST_BillOfMaterials = New System.Windows.Forms.ListBox()
-        Me.GRD_ForcePairs = New CodeBase.DradaVan()
+        Me.GRD_ForcePairs = New CodeBase.RENVEVIAGrid()
         Me.LST_JctDesignAlerts = New System.Windows.Forms.ListBox()
         Me.LST_PipeDesignAlerts = New System.Windows.Forms.ListBox()
-        Me.GRD_PipeElevation = New CodeBase.DradaVan()
+        Me.GRD_PipeElevation = New CodeBase.RENVEVIAGrid()
         Me.LST_JctRawData = New System.Windows.Forms.ListBox()
         Me.LST_JunctionTransientInput = New System.Windows.Forms.ListBox()
         Me.LST_PipeDetail = New System.Windows.Forms.ListBox()
-        Me.GRD_PipeLossInput = New CodeBase.DradaVan()
-        Me.GRD_PipeInput = New CodeBase.DradaVan()
+        Me.GRD_PipeLossInput = New CodeBase.RENVEVIAGrid()
+        Me.GRD_PipeInput = New CodeBase.RENVEVIAGrid()
         Me.LST_GeneralInput = New System.Windows.Forms.ListBox()
         Me.LST_GeneralNotes = New System.Windows.Forms.ListBox()
         Me.LST_GeneralGSC = New System.Windows.Forms.ListBox()
@@ -852,7 +852,7 @@ Partial Class ModelData_Form
 	Friend WithEvents AftListCopy1 As AFTListCopy
 	Public WithEvents LST_JctDesignAlerts As System.Windows.Forms.ListBox
     Public WithEvents LST_PipeDesignAlerts As System.Windows.Forms.ListBox
-    Public WithEvents GRD_ForcePairs As DradaVan
+    Public WithEvents GRD_ForcePairs As RENVEVIAGrid
 	Friend WithEvents mRightClick As System.Windows.Forms.ContextMenuStrip
 	Friend WithEvents mFindObject As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents LST_BillOfMaterials As System.Windows.Forms.ListBox

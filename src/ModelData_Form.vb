@@ -20,7 +20,7 @@ Partial Class ModelData_Form
     ''' grid to refill.
     ''' </summary>
     Friend Class JunctionInputGrid
-        Inherits DradaVan
+        Inherits RENVEVIAGrid
         Private mvarInputGridIndex As Integer
         Friend Property InputGridIndex() As Integer
             Get
@@ -75,11 +75,11 @@ Partial Class ModelData_Form
     Friend Sub AddGridMenu(ctrls As Control.ControlCollection)
         For Each c As Control In ctrls
             If c.Controls.Count > 0 Then AddGridMenu(c.Controls)
-            If TypeOf c Is DradaVan Then
+            If TypeOf c Is RENVEVIAGrid Then
                 RemoveHandler c.MouseDown, AddressOf GRDMouseDown
-                RemoveHandler CType(c, DradaVan).BeforeMouseDown, AddressOf GRDBeforeMouseDown
+                RemoveHandler CType(c, RENVEVIAGrid).BeforeMouseDown, AddressOf GRDBeforeMouseDown
                 AddHandler c.MouseDown, AddressOf GRDMouseDown
-                AddHandler CType(c, DradaVan).BeforeMouseDown, AddressOf GRDBeforeMouseDown
+                AddHandler CType(c, RENVEVIAGrid).BeforeMouseDown, AddressOf GRDBeforeMouseDown
             End If
         Next
     End Sub
@@ -88,7 +88,7 @@ Partial Class ModelData_Form
         ' this must be set before the menu opens.
         Me.ActiveControl = sender
         If e.Button = MouseButtons.Right Then
-            Dim g As DradaVan = CType(sender, DradaVan)
+            Dim g As RENVEVIAGrid = CType(sender, RENVEVIAGrid)
             ' Row 0 is the header row and -1 means no row under the mouse. Neither opens the menu.
             If g.MouseRow > 0 Then
                 Dim c As Integer = g.Col
@@ -106,8 +106,8 @@ Partial Class ModelData_Form
 
     End Sub
     Private Sub mFindObject_Click(sender As Object, e As EventArgs) Handles mFindObject.Click
-        If TypeOf (Me.ActiveControl) Is DradaVan Then
-            Dim g As DradaVan = CType(Me.ActiveControl, DradaVan)
+        If TypeOf (Me.ActiveControl) Is RENVEVIAGrid Then
+            Dim g As RENVEVIAGrid = CType(Me.ActiveControl, RENVEVIAGrid)
             If g.Row = 0 Then Exit Sub
             ' A -1 in either part of the result means the cell maps to no workspace object, so
             ' nothing is searched.
@@ -187,9 +187,9 @@ Partial Class ModelData_Form
         Dim vColWidth(1) As Integer
         ' These grids and lists belong to FORMInput. Adding them to a tab page below moves them
         ' out of their current parent, because a WinForms control has only one parent.
-        FORMInput.GRD_PipeInput.InitDradaVan(FORMInput.Name, True)
-        FORMInput.GRD_PipeLossInput.InitDradaVan(FORMInput.Name, True)
-        FORMInput.GRD_PipeElevation.InitDradaVan(FORMInput.Name, True)
+        FORMInput.GRD_PipeInput.InitRENVEVIAGrid(FORMInput.Name, True)
+        FORMInput.GRD_PipeLossInput.InitRENVEVIAGrid(FORMInput.Name, True)
+        FORMInput.GRD_PipeElevation.InitRENVEVIAGrid(FORMInput.Name, True)
         PrintFormat.PrintReference = True
         PrintFormat.PrintIgnoreEmpty = False
         PrintFormat.PrintSectionNewPage = False
@@ -273,7 +273,7 @@ Partial Class ModelData_Form
                 ' writes to the grid just added, not to an older entry.
                 GRDLST_JunctionInput(i).InputGridIndex = i
                 GRDLST_JunctionInput(i).Tag = CommonStrings.ToSTR(i)
-                GRDLST_JunctionInput(i).InitDradaVan(FORMOutput.Name, True)
+                GRDLST_JunctionInput(i).InitRENVEVIAGrid(FORMOutput.Name, True)
             Else
                 GRDLST_JunctionInput.Add(Nothing)
             End If

@@ -101,7 +101,7 @@ Partial Module ModelData_Mod
             With FORMInput.GRD_PipeElevation
                 .Dock = Windows.Forms.DockStyle.Fill
                 '
-                .InitDradaVan(FORMInput.Name, True)
+                .InitRENVEVIAGrid(FORMInput.Name, True)
                 '
                 For pipeIDX = 1 To MaxPipeIndex
                     ' Values is zero-based while pipeIDX starts at 1. Rows follow the sorted list

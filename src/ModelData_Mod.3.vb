@@ -6,13 +6,13 @@ Imports C1.Win.C1FlexGrid
 
 Partial Module ModelData_Mod
 
-  Private Sub FillMDGridForType(ByRef JctType As Integer, ByRef LocalGrid As DradaVan, ByVal RowFill As Integer)
+  Private Sub FillMDGridForType(ByRef JctType As Integer, ByRef LocalGrid As RENVEVIAGrid, ByVal RowFill As Integer)
     ' Only in EXE_Mode are errors skipped, so a failing step is passed over and the grid may come
     ' out partly filled.
     If EXE_Mode = True Then On Error Resume Next
 
     LocalGrid.Clear()
-    LocalGrid.InitDradaVan(FORMInput.Name, True)
+    LocalGrid.InitRENVEVIAGrid(FORMInput.Name, True)
     If NumberOfComponentTypes(JctType) = 0 Then
       LocalGrid.Visible = False
       Exit Sub
@@ -283,7 +283,7 @@ Partial Module ModelData_Mod
     Dim ScenarioObj As Scenario
 
     FORMInput.GRD_PipeInput.Clear()
-    FORMInput.GRD_PipeInput.InitDradaVan(FORMInput.Name, True)
+    FORMInput.GRD_PipeInput.InitRENVEVIAGrid(FORMInput.Name, True)
 
     sepType = sepTypeEnum.sepTypePageMarker
     CurrentGen = ScenarioMgr.Generation
@@ -293,7 +293,7 @@ Partial Module ModelData_Mod
       .Rows = 1
       ' Column 0 holds the row heading, hence one more column than there are parameters.
       .Cols = GeneralPipeDataObj.NumMDParams + 1
-      .InitDradaVan(FORMInput.Name, True)
+      .InitRENVEVIAGrid(FORMInput.Name, True)
     End With
     ' This runs before NumUniqueAddLoses is read for the loss grid's column count.
     SetAddLossInfo(True)
@@ -302,7 +302,7 @@ Partial Module ModelData_Mod
       .Clear()
       .Rows = 1
       .Cols = NumUniqueAddLoses
-      .InitDradaVan(FORMInput.Name, True)
+      .InitRENVEVIAGrid(FORMInput.Name, True)
     End With
 
     Call GeneralPipeDataObj.ResetMDGridSize(FORMInput.GRD_PipeInput)

@@ -79,7 +79,7 @@ Partial Module ModelData_Mod
     Public Sub FillPipeLossColHead()
         If EXE_Mode Then On Error Resume Next
         Dim i As Integer
-        Dim GRD As DradaVan
+        Dim GRD As RENVEVIAGrid
         GRD = FORMInput.GRD_PipeLossInput
         GRD.Row = 0
         For i = 0 To GRD.Cols - 1

@@ -22,15 +22,15 @@ Partial Class NominalDiameter_Form
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
-    Public WithEvents CMB_InnerDiameterUnits As SelteVel
+    Public WithEvents CMB_InnerDiameterUnits As UnitComboBox
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
     Public WithEvents CMB_Geometry As RENVEVIAComboBox
     Public WithEvents CMB_Type As RENVEVIAComboBox
     Public WithEvents CMB_Size As RENVEVIAComboBox
     Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NonCylinder2Units As SelteVel
+    Public WithEvents CMB_NonCylinder2Units As UnitComboBox
     Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NonCylinder1Units As SelteVel
+    Public WithEvents CMB_NonCylinder1Units As UnitComboBox
     Public WithEvents CMB_Material As RENVEVIAComboBox
     Public WithEvents LBL_Flange As System.Windows.Forms.Label
     Public WithEvents LBL_InnerDiameter As System.Windows.Forms.Label
@@ -50,15 +50,15 @@ Partial Class NominalDiameter_Form
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
-        Me.CMB_InnerDiameterUnits = New CodeBase.SelteVel()
+        Me.CMB_InnerDiameterUnits = New CodeBase.UnitComboBox()
         Me.TXT_InnerDiameter = New System.Windows.Forms.TextBox()
         Me.CMB_Geometry = New CodeBase.RENVEVIAComboBox()
         Me.CMB_Type = New CodeBase.RENVEVIAComboBox()
         Me.CMB_Size = New CodeBase.RENVEVIAComboBox()
         Me.TXT_NonCylinder2 = New System.Windows.Forms.TextBox()
-        Me.CMB_NonCylinder2Units = New CodeBase.SelteVel()
+        Me.CMB_NonCylinder2Units = New CodeBase.UnitComboBox()
         Me.TXT_NonCylinder1 = New System.Windows.Forms.TextBox()
-        Me.CMB_NonCylinder1Units = New CodeBase.SelteVel()
+        Me.CMB_NonCylinder1Units = New CodeBase.UnitComboBox()
         Me.CMB_Material = New CodeBase.RENVEVIAComboBox()
         Me.LBL_Flange = New System.Windows.Forms.Label()
         Me.LBL_InnerDiameter = New System.Windows.Forms.Label()

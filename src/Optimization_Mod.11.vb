@@ -351,7 +351,7 @@ Partial Module Optimization_Mod
                 .Tag = FORMOutput.GridTagPipeConstraints
                 .Dock = DockStyle.Fill
 
-                .InitDradaVan(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
 
                 .Rows = NumValidPipe + 1
                 .Cols = NumConstraints + 1

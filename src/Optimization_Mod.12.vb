@@ -409,7 +409,7 @@ Partial Module Optimization_Mod
 
                 .Dock = System.Windows.Forms.DockStyle.Fill
 
-                .InitDradaVan(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
                 .Rows = NumJctsWithConstraints + 1
                 .Cols = NumConstraints + 1
 

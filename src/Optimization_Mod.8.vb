@@ -88,7 +88,7 @@ Partial Module Optimization_Mod
         Dim SizedByCol() As Single
         Dim UnsizedByCol() As Single
 
-        Dim Grid As DradaVan
+        Dim Grid As RENVEVIAGrid
 
         'Get output options
         ShowOptOnly = OutputData.ShowOptOnly <> 0
@@ -377,7 +377,7 @@ Partial Module Optimization_Mod
 
             .Clear()
 
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
 
             .Rows = 1
 

@@ -125,7 +125,7 @@ Partial Module Optimization_Mod
             End If
             'allow resizing of grid explicitly
             .Dock = Windows.Forms.DockStyle.Fill
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
         End With
 
         For PipeIndex = 1 To MaxPipeIndex
@@ -241,7 +241,7 @@ Partial Module Optimization_Mod
 
             'allow resizing of grid explicitly
             .Dock = Windows.Forms.DockStyle.Fill
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
         End With
 
         For JctIndex = 1 To MaxJctIndex

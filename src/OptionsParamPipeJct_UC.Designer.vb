@@ -33,7 +33,7 @@ Partial Class OptionsParamPipeJct_UC
         Me.OPT_ElevationSpecified_UseMostRecent = New System.Windows.Forms.RadioButton()
         Me.OPT_ElevationSpecified_Unspecified = New System.Windows.Forms.RadioButton()
         Me.OPT_ElevationSpecified_Specified = New System.Windows.Forms.RadioButton()
-        Me.CMB_DefaultElevationUnits = New CodeBase.SelteVel()
+        Me.CMB_DefaultElevationUnits = New CodeBase.UnitComboBox()
         Me.FRM_Design = New System.Windows.Forms.GroupBox()
         Me.TXT_DesignFactorHeatTransfer = New System.Windows.Forms.TextBox()
         Me.TXT_DesignFactorPump = New System.Windows.Forms.TextBox()
@@ -482,7 +482,7 @@ End Sub
     Public WithEvents OPT_ElevationSpecified_UseMostRecent As Windows.Forms.RadioButton
     Public WithEvents OPT_ElevationSpecified_Unspecified As Windows.Forms.RadioButton
     Public WithEvents OPT_ElevationSpecified_Specified As Windows.Forms.RadioButton
-    Public WithEvents CMB_DefaultElevationUnits As SelteVel
+    Public WithEvents CMB_DefaultElevationUnits As UnitComboBox
     Public WithEvents TXT_DefaultElevation As Windows.Forms.TextBox
     Public WithEvents FRM_Design As Windows.Forms.GroupBox
     Public WithEvents TXT_DesignFactorHeatTransfer As Windows.Forms.TextBox

@@ -2,7 +2,7 @@ Partial Class Orifice_Form
     Inherits System.Windows.Forms.Form
 
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label

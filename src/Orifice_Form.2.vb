@@ -42,7 +42,7 @@ Partial Friend Class Orifice_Form
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -62,17 +62,17 @@ Partial Friend Class Orifice_Form
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As UnitComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents CHK_ExitOrifice As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_UserBaseAreaUnits As SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As UnitComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents OPT_FlowAreaType_Diameter As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowAreaType_Area As System.Windows.Forms.RadioButton
     Public WithEvents TXT_FlowArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowAreaUnits As SelteVel
+    Public WithEvents CMB_FlowAreaUnits As UnitComboBox
     Public WithEvents TXT_R_D As System.Windows.Forms.TextBox
     Public WithEvents LBL_AreaRatioDownstream As System.Windows.Forms.Label
     Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label

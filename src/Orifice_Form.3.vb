@@ -16,9 +16,9 @@ Partial Class Orifice_Form
     Public WithEvents OPT_Loss_Cd_Inline As System.Windows.Forms.RadioButton
     Public WithEvents FRM_FillingDrainingVentProperties As System.Windows.Forms.GroupBox
     Public WithEvents TXT_FillingDrainingGasTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_FillingDrainingGasCdA As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FillingDrainingGasCdAUnits As CodeBase.SelteVel
+    Public WithEvents CMB_FillingDrainingGasCdAUnits As CodeBase.UnitComboBox
 
     ''' <summary>
     ''' The c-prefixed members below let shared junction-editing code reach this form's fields and
@@ -103,7 +103,7 @@ Partial Class Orifice_Form
             Return CHK_ElevationSame
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -113,12 +113,12 @@ Partial Class Orifice_Form
             Return CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -242,7 +242,7 @@ Partial Class Orifice_Form
             Return TXT_UserBaseArea
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -340,11 +340,11 @@ Partial Class Orifice_Form
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits As SelteVel Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits As UnitComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return CMB_MultiplierDiameterUnits
         End Get
-        Set(value As SelteVel)
+        Set(value As UnitComboBox)
             ' Replacing the combo box moves its Handles-clause event wiring to the new instance.
             CMB_MultiplierDiameterUnits = value
         End Set
@@ -378,7 +378,7 @@ Partial Class Orifice_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits As SelteVel Implements iFillingDraining.cCMB_FillingDrainingGasCdAUnits
+    Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits As UnitComboBox Implements iFillingDraining.cCMB_FillingDrainingGasCdAUnits
         Get
             Return CMB_FillingDrainingGasCdAUnits
         End Get
@@ -390,7 +390,7 @@ Partial Class Orifice_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits As SelteVel Implements iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
+    Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits As UnitComboBox Implements iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
         Get
             Return CMB_FillingDrainingGasTemperatureUnits
         End Get

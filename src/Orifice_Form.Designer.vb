@@ -12,7 +12,7 @@ Partial Class Orifice_Form
     Public WithEvents LBL_MultiplierDiameterUnits As Label
     Public WithEvents LBL_OptionalColor As Label
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents CMB_MultiplierDiameterUnits As UnitComboBox
     Public WithEvents TXT_Check As TextBox
     Public WithEvents BTN_ScaleMultiplier As Button
     Public WithEvents BTN_GetNominalID As Button
@@ -26,10 +26,10 @@ Partial Class Orifice_Form
     Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
     Public WithEvents TAB_Curve As RENVEVIATab
     Public WithEvents TXT_BackPressure As TextBox
-    Public WithEvents CMB_BackPressureUnits As SelteVel
+    Public WithEvents CMB_BackPressureUnits As UnitComboBox
     Public WithEvents OPT_BackPressureType_Head As RadioButton
     Public WithEvents OPT_BackPressureType_Pressure As RadioButton
-    Public WithEvents CMB_BackTemperatureUnits As SelteVel
+    Public WithEvents CMB_BackTemperatureUnits As UnitComboBox
     Public WithEvents TXT_BackTemperature As TextBox
     Public WithEvents LBL_BackPressure As Label
     Public WithEvents LBL_BackTemperature As Label
@@ -41,6 +41,6 @@ Partial Class Orifice_Form
     Public WithEvents CHK_DisplayNumber As CheckBox
     Public WithEvents FRM_Display As GroupBox
     Public WithEvents TXT_InitialPressure As TextBox
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
     Public WithEvents OPT_InitialPressure_Pressure As RadioButton
 End Class

@@ -10,7 +10,7 @@ Partial Friend Class OutputControl_Form
     'used to track when the form has loaded/does not need update routines execcuted
     'used to identify sub routines called by scroll bars for processing
 	
-	Public WithEvents CMB_TimeFormat As SelteVel
+	Public WithEvents CMB_TimeFormat As UnitComboBox
 
     Private Sub TXT_Title_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Title.TextChanged
 

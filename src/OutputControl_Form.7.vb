@@ -10,7 +10,7 @@ Partial Friend Class OutputControl_Form
     Public WithEvents LBL_JctCount As System.Windows.Forms.Label
     Public WithEvents LST_Deltas As RENVEVIAListBox
     Public WithEvents VSC_DeltaList As System.Windows.Forms.VScrollBar
-    Public WithEvents CMB_Units As SelteVel
+    Public WithEvents CMB_Units As UnitComboBox
     Public WithEvents CMB_Parameters As RENVEVIAComboBox
     Public WithEvents OPT_Inlet_Upstream As System.Windows.Forms.RadioButton
     Public WithEvents LST_JctList_Upstream As RENVEVIAListBox

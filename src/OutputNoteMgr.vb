@@ -339,7 +339,7 @@ Friend Class OutputNoteMgr
 
     End Sub
     Public Structure GridAndDisplayOrder
-        Public Grid As DradaVan
+        Public Grid As RENVEVIAGrid
         Public Displayorder() As OutputDisplayStruct
     End Structure
 
@@ -351,29 +351,29 @@ Friend Class OutputNoteMgr
         'Steady state output of general output   
         For Each Tab As RENVEVIATabPage In FORMOutput.TAB_GeneralOutput.TabPages
             If Not Tab.Controls.Count > 0 Then Continue For
-            If TypeOf Tab.Controls.Item(0) Is DradaVan Then
-                AddGridTolistGrids(TryCast(Tab.Controls.Item(0), DradaVan))
+            If TypeOf Tab.Controls.Item(0) Is RENVEVIAGrid Then
+                AddGridTolistGrids(TryCast(Tab.Controls.Item(0), RENVEVIAGrid))
             End If
         Next
         'Steady state output of Pipe Output
         For Each Tab As RENVEVIATabPage In FORMOutput.TAB_PipeOutput.TabPages
             If Not Tab.Controls.Count > 0 Then Continue For
-            If TypeOf Tab.Controls.Item(0) Is DradaVan Then
-                AddGridTolistGrids(TryCast(Tab.Controls.Item(0), DradaVan))
+            If TypeOf Tab.Controls.Item(0) Is RENVEVIAGrid Then
+                AddGridTolistGrids(TryCast(Tab.Controls.Item(0), RENVEVIAGrid))
             End If
         Next
         'Steady state output of Junction Output
         For Each Tab As RENVEVIATabPage In FORMOutput.TAB_JunctionOutput.TabPages
             If Not Tab.Controls.Count > 0 Then Continue For
-            If TypeOf Tab.Controls.Item(0) Is DradaVan Then
-                AddGridTolistGrids(TryCast(Tab.Controls.Item(0), DradaVan))
+            If TypeOf Tab.Controls.Item(0) Is RENVEVIAGrid Then
+                AddGridTolistGrids(TryCast(Tab.Controls.Item(0), RENVEVIAGrid))
             End If
         Next
         SetOutputGridNotes()
     End Sub
 
 
-    Public Sub AddGridTolistGrids(grid As DradaVan)
+    Public Sub AddGridTolistGrids(grid As RENVEVIAGrid)
         Dim objecttype As objtypesEnum
         Dim griddiplayorder As GridAndDisplayOrder
         objecttype = objtypesEnum.objtypeBoth
@@ -417,7 +417,7 @@ Friend Class OutputNoteMgr
                         If OutputData.ShowResultsDiagCol = 1 AndAlso (CInt(row("NoteObjectType")) = objtypesEnum.objtypePipeHTOutput OrElse CInt(row("NoteObjectType")) = objtypesEnum.objtypePumpSummary) Then idx += 1
                         ' The cell data is read, given the note ID and written back, so the grid
                         ' holds the ID; changing the local copy alone does not update the cell.
-                        Dim cl = CType(q.Grid.Cell(CellPropertySettings.flexcpData, i, idx), DradaVan.RENVEVIACellDataStruct)
+                        Dim cl = CType(q.Grid.Cell(CellPropertySettings.flexcpData, i, idx), RENVEVIAGrid.RENVEVIACellDataStruct)
                         cl.NoteId = CInt(row("NoteUniqueID"))
                         q.Grid.Cell(CellPropertySettings.flexcpData, i, idx) = cl
                     End If
@@ -447,7 +447,7 @@ Friend Class OutputNoteMgr
         Return -1
     End Function
 
-    Friend Sub GetObjectTypeFromGridClick(ByRef Grid As DradaVan, ByRef ObjectType As objtypesEnum)
+    Friend Sub GetObjectTypeFromGridClick(ByRef Grid As RENVEVIAGrid, ByRef ObjectType As objtypesEnum)
         ' These three grids are matched by name, before any tag test.
         If Grid.Name = "GRD_GSCGoals" Then
             ObjectType = objtypesEnum.objtypeGSCGoal
@@ -540,7 +540,7 @@ Friend Class OutputNoteMgr
     ''' under the mouse. For GSC grids it returns Nothing, and it exits early when the mouse row is
     ''' the header.
     ''' </summary>
-    Friend Function GetParameterIDFromGridClick(ByRef QuickGrid As DradaVan, ByRef ObjectType As objtypesEnum, ByRef ParameterID As Integer) As OutputDisplayStruct()
+    Friend Function GetParameterIDFromGridClick(ByRef QuickGrid As RENVEVIAGrid, ByRef ObjectType As objtypesEnum, ByRef ParameterID As Integer) As OutputDisplayStruct()
         'Use this to set the display order
         Dim DisplayOrder() As OutputDisplayStruct
         Dim StructIndex As Integer

@@ -38,7 +38,7 @@ Public Class OutputNote_Form
     ''' <param name="grd"></param>
     ''' <returns>New note Id (record hasn't been written yet)</returns>
     ''' <remarks></remarks>
-    Friend Function LoadNote(grd As DradaVan) As Integer
+    Friend Function LoadNote(grd As RENVEVIAGrid) As Integer
         ' Suppresses the TextChanged save while the controls are reset for the new note.
         loading = True
         Dim objtype As ObjtypesEnum

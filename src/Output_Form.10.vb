@@ -272,8 +272,8 @@ Partial Friend Class Output_Form
     ''' </summary>
     Private Sub mFindOnWorkspace_Click(sender As Object, e As EventArgs) Handles mFindOnWorkspace.Click
         ' Get the grid associated with the active control.
-        If TypeOf ActiveControl Is DradaVan Then
-            Dim Grid = CType(ActiveControl, DradaVan)
+        If TypeOf ActiveControl Is RENVEVIAGrid Then
+            Dim Grid = CType(ActiveControl, RENVEVIAGrid)
 
             'Get the saved object type and tag for the current cell in the grid.
             Dim ObjTypeAndTag = Grid.GetObjectTypeAndTag(Grid.Row, Grid.Col)
@@ -323,7 +323,7 @@ Partial Friend Class Output_Form
     ''' <summary>
     ''' x and y are relative to grd, as ContextMenuStrip.Show(Control, x, y) expects.
     ''' </summary>
-    Public Sub ShowQuickGraph(ByVal grd As DradaVan, ByVal ObjType As objtypesEnum, ByVal x As Integer, ByVal y As Integer)
+    Public Sub ShowQuickGraph(ByVal grd As RENVEVIAGrid, ByVal ObjType As objtypesEnum, ByVal x As Integer, ByVal y As Integer)
         'This subroutine shows the context menu strip control mQuickGraphUnits.
         'The control is delivered based on the grid that is passed and input control the x and y
         'positions.

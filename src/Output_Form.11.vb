@@ -5,14 +5,14 @@ Partial Class Output_Form
     ''' <summary>
     ''' Shared MouseDown handler for every result grid. It records the clicked cell, hides the note
     ''' items, and on a right click selects the clicked region and shows mQuickGraphUnits set up for
-    ''' the grid's tab and type. It returns the grid, or Nothing when sender is not an DradaVan, when
+    ''' the grid's tab and type. It returns the grid, or Nothing when sender is not an RENVEVIAGrid, when
     ''' FORMOutput.Popup is -1, or when a summary column maps to no parameter (each Exit Function
     ''' leaves the default return value).
     ''' </summary>
-    Private Function Global_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) As DradaVan
+    Private Function Global_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) As RENVEVIAGrid
         'Control has been clicked.
-        If Not (TypeOf (sender) Is DradaVan) Then Exit Function
-        Dim GridWithClick As DradaVan = sender 'make the control more specific
+        If Not (TypeOf (sender) Is RENVEVIAGrid) Then Exit Function
+        Dim GridWithClick As RENVEVIAGrid = sender 'make the control more specific
         ' This is the click offset by the grid's Left and Top. For example, a click at (10,5) on a
         ' grid at (100,40) gives (110,45). Every menu Show below uses it.
         Dim TestPoint As Point = New Point(e.X + GridWithClick.Left, e.Y + GridWithClick.Top)
@@ -498,7 +498,7 @@ right_mouse_end:
     ''' row.
     ''' </summary>
     Private Sub GRD_PipeSlurry_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_PipeSlurry.MouseDown
-        Dim GridWithClick As DradaVan = Global_MouseDown(Sender, e)
+        Dim GridWithClick As RENVEVIAGrid = Global_MouseDown(Sender, e)
         If Popup = -1 Then Exit Sub
 
         GridWithClick.MouseDownRow = GridWithClick.MouseRow
@@ -516,7 +516,7 @@ right_mouse_end:
 end_pipe_slurry_mousedown:
     End Sub
     Private Sub GRD_PipeSlurryTransient_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_PipeSlurryTransient.MouseDown
-        Dim GridWithClick As DradaVan = Global_MouseDown(Sender, e)
+        Dim GridWithClick As RENVEVIAGrid = Global_MouseDown(Sender, e)
         If Popup = -1 Then Exit Sub
 
         Dim i As Integer
@@ -533,14 +533,14 @@ end_grid_mousedown:
         '8.2.0 add 492
         Dim BaseParam As Integer
         Dim i As Integer
-        Dim GridWithClick As DradaVan = Global_MouseDown(Sender, e)
+        Dim GridWithClick As RENVEVIAGrid = Global_MouseDown(Sender, e)
         If Me.Popup = -1 Then Exit Sub
     End Sub
     Private Sub GRD_PipeHeatTransfer_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_PipeHeatTransfer.MouseDown
         '8.2.0 add 492
         Dim BaseParam As Integer
         Dim i As Integer
-        Dim GridWithClick As DradaVan = Global_MouseDown(Sender, e)
+        Dim GridWithClick As RENVEVIAGrid = Global_MouseDown(Sender, e)
         '9.1.2 add 512
         BaseParam = ComponentData.OutputData.ShowResultsDiagCol
         If Me.Popup = -1 Then Exit Sub
@@ -602,7 +602,7 @@ end_PipeInternal_MouseDown:
     ''' </summary>
     Private Sub GRD_TransientPipeMaxMin_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_TransientPipeMaxMin.MouseDown
         If Popup = -1 Then Exit Sub 'user does not want any popups
-        Dim GridWithClick As DradaVan = Global_MouseDown(Sender, e)
+        Dim GridWithClick As RENVEVIAGrid = Global_MouseDown(Sender, e)
         'Middle mouse button has been selected from the grid.
         '5.0.3 add 376 Middle button brings up component input instead of crashing program
         'Left-button mouse down is used to select text in the grid.
@@ -625,7 +625,7 @@ end_PipeInternal_MouseDown:
         Dim BaseParam As Integer
         Dim i As Integer
         Dim k As Integer 'no longer passed as argument in setupquickgraph
-        Dim GridWithClick As DradaVan = Global_MouseDown(Sender, e)
+        Dim GridWithClick As RENVEVIAGrid = Global_MouseDown(Sender, e)
         '9.1.2 add 512
         Dim JctNum As Integer
         If Me.Popup = -1 Then Exit Sub

@@ -58,7 +58,7 @@ Partial Friend Class Output_Form
         Dim ClipString(GridData.Rows - 1) As String
         Dim RowDataValue(GridData.Rows - 1) As Integer
         Dim ArrayCount As Integer
-        Dim DataRow(GridData.Rows - 1, GridData.Cols - 1) As DradaVan.RENVEVIACellDataStruct
+        Dim DataRow(GridData.Rows - 1, GridData.Cols - 1) As RENVEVIAGrid.RENVEVIACellDataStruct
         Dim SortForm As Cancel_Form
         Dim StringNeeded As Boolean
 
@@ -306,7 +306,7 @@ Partial Friend Class Output_Form
             End If
 
             For j = 0 To GridData.Cols - 1
-                DataRow(i, j) = CType(GridData.Cell(CellPropertySettings.flexcpData, i, j), DradaVan.RENVEVIACellDataStruct)
+                DataRow(i, j) = CType(GridData.Cell(CellPropertySettings.flexcpData, i, j), RENVEVIAGrid.RENVEVIACellDataStruct)
             Next
         Next
 

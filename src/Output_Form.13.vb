@@ -11,7 +11,7 @@ Partial Friend Class Output_Form
     Inherits System.Windows.Forms.Form
 
     Friend Class SummaryGrid
-        Inherits DradaVan
+        Inherits RENVEVIAGrid
 
         Private mvarSummaryGridIndex As Integer
 
@@ -26,7 +26,7 @@ Partial Friend Class Output_Form
     End Class
 
     Friend Class JunctionConstraintsGrid
-        Inherits DradaVan
+        Inherits RENVEVIAGrid
 
         Private mvarConstraintsGridIndex As Integer
 
@@ -41,7 +41,7 @@ Partial Friend Class Output_Form
     End Class
 
     Friend Class JunctionOutputGrid
-        Inherits DradaVan
+        Inherits RENVEVIAGrid
 
         Private mvarOutputGridIndex As Integer
 

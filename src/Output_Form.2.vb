@@ -26,7 +26,7 @@ Partial Friend Class Output_Form
     ''' of "Copy", "Row", "Column", "Table" or "Cell". Items a branch does not assign keep whatever
     ''' visibility they already had.
     ''' </summary>
-    Private Sub CreateRightClickMenu(ByVal CellType As String, ByVal GridType As String, ByRef grd As DradaVan,
+    Private Sub CreateRightClickMenu(ByVal CellType As String, ByVal GridType As String, ByRef grd As RENVEVIAGrid,
                                      ByVal MouseLocation As Point)
         Dim PrimaryMenu As Boolean
         Dim SecondaryMenu As Boolean
@@ -427,7 +427,7 @@ Partial Friend Class Output_Form
     ''' Returns True only when note items were set up for the current cell. The caller then uses
     ''' this to decide separators.
     ''' </summary>
-    Friend Function SetNoteMenu(ByVal grd As DradaVan, ByVal MouseLocation As Point) As Boolean
+    Friend Function SetNoteMenu(ByVal grd As RENVEVIAGrid, ByVal MouseLocation As Point) As Boolean
         Dim CellVal As Boolean
 
         ' Column 0 decides whether notes apply. Its text with "x" removed must be numeric, so
@@ -450,10 +450,10 @@ Partial Friend Class Output_Form
 
         ' If the cell has no data object, CType of Nothing to this structure gives its default
         ' value, so NoteId is 0 and the cell counts as having no note.
-        Dim CellData As DradaVan.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), DradaVan.RENVEVIACellDataStruct)
+        Dim CellData As RENVEVIAGrid.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), RENVEVIAGrid.RENVEVIACellDataStruct)
 
         ' The grid travels to the note click handlers through each item's Tag, and each handler
-        ' ignores the click unless Tag is an DradaVan.
+        ' ignores the click unless Tag is an RENVEVIAGrid.
         mNoteAdd.Tag = grd
         mNoteEdit.Tag = grd
         mNoteCopy.Tag = grd
@@ -475,10 +475,10 @@ Partial Friend Class Output_Form
 
     Private Sub mAddNote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteAdd.Click
         ' sender is typed Object, so .tag is resolved by late binding and needs Option Strict Off.
-        If TypeOf sender.tag Is DradaVan Then
+        If TypeOf sender.tag Is RENVEVIAGrid Then
 
-            Dim grd As DradaVan = CType(sender.tag, DradaVan)
-            Dim CellData As DradaVan.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), DradaVan.RENVEVIACellDataStruct)
+            Dim grd As RENVEVIAGrid = CType(sender.tag, RENVEVIAGrid)
+            Dim CellData As RENVEVIAGrid.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), RENVEVIAGrid.RENVEVIACellDataStruct)
             GlobalDeclarations.NoteForm.LoadNote(grd)
 
             NoteForm.ActiveControl = NoteForm.txtNote
@@ -516,10 +516,10 @@ Partial Friend Class Output_Form
     End Sub
 
     Private Sub mNoteCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If TypeOf sender.tag Is DradaVan Then
+        If TypeOf sender.tag Is RENVEVIAGrid Then
 
-            Dim grd As DradaVan = CType(sender.tag, DradaVan)
-            Dim CellData As DradaVan.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), DradaVan.RENVEVIACellDataStruct)
+            Dim grd As RENVEVIAGrid = CType(sender.tag, RENVEVIAGrid)
+            Dim CellData As RENVEVIAGrid.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), RENVEVIAGrid.RENVEVIACellDataStruct)
             GlobalDeclarations.NoteForm.LoadNote(CellData.NoteId)
 
             ' Clipboard.SetText throws when the note text is Nothing or empty.
@@ -531,10 +531,10 @@ Partial Friend Class Output_Form
     End Sub
 
     Private Sub mNoteEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If TypeOf sender.tag Is DradaVan Then
+        If TypeOf sender.tag Is RENVEVIAGrid Then
 
-            Dim grd As DradaVan = CType(sender.tag, DradaVan)
-            Dim CellData As DradaVan.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), DradaVan.RENVEVIACellDataStruct)
+            Dim grd As RENVEVIAGrid = CType(sender.tag, RENVEVIAGrid)
+            Dim CellData As RENVEVIAGrid.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), RENVEVIAGrid.RENVEVIACellDataStruct)
             GlobalDeclarations.NoteForm.LoadNote(CellData.NoteId)
             Dim cellLeft As Single
             Dim cellTop As Single
@@ -564,10 +564,10 @@ Partial Friend Class Output_Form
     End Sub
 
     Private Sub mNoteDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If TypeOf sender.tag Is DradaVan Then
+        If TypeOf sender.tag Is RENVEVIAGrid Then
 
-            Dim grd As DradaVan = CType(sender.tag, DradaVan)
-            Dim CellData As DradaVan.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), DradaVan.RENVEVIACellDataStruct)
+            Dim grd As RENVEVIAGrid = CType(sender.tag, RENVEVIAGrid)
+            Dim CellData As RENVEVIAGrid.RENVEVIACellDataStruct = CType(grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col), RENVEVIAGrid.RENVEVIACellDataStruct)
             ' After removing the note from the manager, NoteId is cleared so the next right-click
             ' on this cell offers Add again.
             OutputNotesMgr.NoteDelete(CellData.NoteId)

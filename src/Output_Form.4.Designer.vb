@@ -31,7 +31,7 @@ Partial Class Output_Form
     Friend WithEvents mPipeHxResultsDiagram As ToolStripMenuItem
     Friend WithEvents mPumpResultsDiagram As ToolStripMenuItem
     Friend WithEvents mValveResultsDiagram As ToolStripMenuItem
-    Public WithEvents GRD_ForceSummary As DradaVan
+    Public WithEvents GRD_ForceSummary As RENVEVIAGrid
     Public WithEvents LST_PFA As ListBox
     Friend WithEvents mExcelSep As ToolStripSeparator
     Friend WithEvents mExcelLinkAdd As ToolStripMenuItem

@@ -211,7 +211,7 @@ Partial Friend Class Output_Form
         Dim OriginalPos As Integer = EventArgs.Col
         Dim NewPos As Integer = EventArgs.Position
 
-        Dim tempGrid As DradaVan = CType(eventSender, DradaVan)
+        Dim tempGrid As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
         Dim Count As Integer = OutputData.NumSlurryParamsUsed
         Dim DisplayStruct(Count) As OutputDisplayStruct
 
@@ -281,7 +281,7 @@ Partial Friend Class Output_Form
         Dim OriginalPos As Integer = eventArgs.Col
         Dim NewPos As Integer = eventArgs.Position
 
-        Dim tempGrid As DradaVan = CType(eventSender, DradaVan)
+        Dim tempGrid As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
         Dim Count As Integer = OutputData.NumSlurryTransParamsUsed
         Dim DisplayStruct(Count) As OutputDisplayStruct
 

@@ -243,7 +243,7 @@ Partial Friend Class Output_Form
 
 
         ' The dragged grid is passed on so its selection can be reset after reordering.
-        Dim grd As DradaVan = CType(eventSender, DradaVan)
+        Dim grd As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
 
         Dim LocalNumParams As Integer
         LocalNumParams = OutputData.NumJctTransParamsUsed
@@ -256,7 +256,7 @@ Partial Friend Class Output_Form
     Private Sub JunctionOutputGrid_AfterDragColumn(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs)
         Dim Col As Integer = eventArgs.Col
         Dim Position As Integer = eventArgs.Position
-        Dim grd As DradaVan = CType(eventSender, DradaVan)
+        Dim grd As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
         Dim tabparent As String
 
         tabparent = grd.Parent.Tag
@@ -303,7 +303,7 @@ Partial Friend Class Output_Form
     End Sub
 
     Private Sub SummaryGrid_BeforeDragColumn(ByVal eventSender As System.Object, ByVal e As C1.Win.C1FlexGrid.DragRowColEventArgs)
-        Dim grd As DradaVan = CType(eventSender, DradaVan)
+        Dim grd As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
 
 
         ' With the results-diagnostic column on, column 1 of the pump summary grid is pinned. Only
@@ -320,7 +320,7 @@ Partial Friend Class Output_Form
         Dim Col As Integer = eventArgs.Col
         Dim Position As Integer = eventArgs.Position
 
-        Dim grd As DradaVan = CType(eventSender, DradaVan)
+        Dim grd As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
 
         Dim LocalNumParams As Integer
         Dim LocalOutputParams() As OutputDisplayStruct
@@ -387,7 +387,7 @@ Partial Friend Class Output_Form
     ''' 4, and stores the dragged entry with GridColumn 5. With the diagnostic column shown, it
     ''' would get GridColumn 4.
     ''' </summary>
-    Private Sub ReorderOutputColumns(ByRef LocalGrid As DradaVan, ByRef OldCol As Integer, ByVal NewCol As Integer, ByVal LocalNumParams As Integer, ByRef LocalDisplayOrderStruct() As OutputDisplayStruct, Optional ByVal IsResultsDiagShown As Boolean = False)
+    Private Sub ReorderOutputColumns(ByRef LocalGrid As RENVEVIAGrid, ByRef OldCol As Integer, ByVal NewCol As Integer, ByVal LocalNumParams As Integer, ByRef LocalDisplayOrderStruct() As OutputDisplayStruct, Optional ByVal IsResultsDiagShown As Boolean = False)
         Dim TempNumParams As Integer
         Dim LocalDisplayRecord As OutputDisplayStruct = New OutputDisplayStruct()
 
@@ -583,7 +583,7 @@ Partial Friend Class Output_Form
         Dim Col As Integer = e.Col
         Dim Position As Integer = e.Position
 
-        Dim grd As DradaVan = CType(eventSender, DradaVan)
+        Dim grd As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
 
         Dim LocalNumParams As Integer
         Dim LocalOutputParams() As OutputDisplayStruct

@@ -158,7 +158,7 @@ Partial Friend Class Output_Form
     Private Sub GRD_PipeOptOutput_AfterDragColumn(eventSender As Object, eventArgs As DragRowColEventArgs) Handles GRD_PipeOptOutput.AfterDragColumn
         Dim Col As Integer = eventArgs.Col
         Dim Position As Integer = eventArgs.Position
-        Dim Grid As DradaVan = eventSender
+        Dim Grid As RENVEVIAGrid = eventSender
         Dim NumColumns As Integer = OutputData.NumPipeOptParamsUsed
         ' The stored display order and the count of used parameters go to ReorderOutputColumns
         ' together with the drag source and target. This keeps the saved order in step with what
@@ -221,7 +221,7 @@ Partial Friend Class Output_Form
     Private Sub GRD_PipeOutput_AfterDragColumn(eventSender As Object, eventArgs As DragRowColEventArgs) Handles GRD_PipeOutput.AfterDragColumn
         Dim Col As Integer = eventArgs.Col
         Dim Position As Integer = eventArgs.Position
-        Dim Grid As DradaVan = eventSender
+        Dim Grid As RENVEVIAGrid = eventSender
         Dim NumColumns As Integer = OutputData.NumPipeParamsUsed
         Dim ColumnOrder(NumColumns) As OutputDisplayStruct : ColumnOrder = OutputData.DisplayOrderPipe
         ReorderOutputColumns(Grid, Col, Position, NumColumns, ColumnOrder, False)
@@ -364,7 +364,7 @@ Partial Friend Class Output_Form
     Private Sub GRD_TransientPipeOutput_AfterDragColumn(eventSender As Object, EventArgs As DragRowColEventArgs) Handles GRD_TransientPipeOutput.AfterDragColumn
         Dim Col As Integer = EventArgs.Col
         Dim Position As Integer = EventArgs.Position
-        Dim Grid As DradaVan = eventSender
+        Dim Grid As RENVEVIAGrid = eventSender
         Dim NumColumns As Integer = OutputData.NumPipeTransParamsUsed
         Dim ColumnOrder(NumColumns) As OutputDisplayStruct : ColumnOrder = OutputData.DisplayOrderPipeTrans
         ReorderOutputColumns(Grid, Col, Position, NumColumns, ColumnOrder, False)

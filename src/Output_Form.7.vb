@@ -177,8 +177,8 @@ Partial Friend Class Output_Form
     ''' </summary>
     Private Sub RefreshCurrentGridSelection(ByVal parent As System.Windows.Forms.Control)
         For Each ctl As System.Windows.Forms.Control In parent.Controls
-            If TypeOf ctl Is DradaVan Then
-                Dim grdC As DradaVan
+            If TypeOf ctl Is RENVEVIAGrid Then
+                Dim grdC As RENVEVIAGrid
                 grdC = ctl
                 If grdC.Tag = FORMMDIControls.GRD_Selection(0, 1) Then
                     grdC.CalculateFromSelection()
@@ -383,7 +383,7 @@ Partial Friend Class Output_Form
             End If
         End With
     End Sub
-    Private Function SetupQuickGraph(ByRef Grid1 As DradaVan, ByRef ObjType As ComponentData.ObjTypesEnum, ByRef ObjIndex As Integer) As Boolean
+    Private Function SetupQuickGraph(ByRef Grid1 As RENVEVIAGrid, ByRef ObjType As ComponentData.ObjTypesEnum, ByRef ObjIndex As Integer) As Boolean
         SetupQuickGraph = False 'default to false - this is to see if any selected pipes are summary pipes
         Dim RowX As Integer = Grid1.MouseDownRow
         Dim ColX As Integer = Grid1.MouseDownCol

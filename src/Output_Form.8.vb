@@ -400,7 +400,7 @@ Partial Friend Class Output_Form
 	Private Sub GRD_CostReport_AfterDragColumn(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_CostReport.AfterDragColumn
 		Dim Col As Integer = eventArgs.Col
 		Dim Position As Integer = eventArgs.Position
-		Dim Grid As DradaVan = CType(eventSender, CodeBase.DradaVan)
+		Dim Grid As RENVEVIAGrid = CType(eventSender, CodeBase.RENVEVIAGrid)
 		
 		Dim DisplayOrder() As ComponentData.OutputDisplayStruct
 		ReDim DisplayOrder(ComponentData.OutputData.NumCostReportParamsUsed)

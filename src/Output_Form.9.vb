@@ -154,26 +154,26 @@ Partial Friend Class Output_Form
 			Case mExcelLinkAdd.Name
 				mExcelLink_Click(QuickGrid, New EventArgs)
 			Case mSortAsc.Name
-				Dim GridRef As DradaVan = CType(mSort.Tag, DradaVan)
+				Dim GridRef As RENVEVIAGrid = CType(mSort.Tag, RENVEVIAGrid)
 				' Sorts on the grid's current column. The third argument is 1 for ascending and 0
 				' for descending. The fourth is -1 to compare absolute values and 0 to compare
 				' signed values.
 				SortGrid(GridRef, GridRef.Col, 1, 0, iTab)
 			Case mSortAscAbs.Name
-				Dim GridRef As DradaVan = CType(mSort.Tag, DradaVan)
+				Dim GridRef As RENVEVIAGrid = CType(mSort.Tag, RENVEVIAGrid)
 				SortGrid(GridRef, GridRef.Col, 1, -1, iTab)
 
 			Case mSortDesc.Name
-				Dim GridRef As DradaVan = CType(mSort.Tag, DradaVan)
+				Dim GridRef As RENVEVIAGrid = CType(mSort.Tag, RENVEVIAGrid)
 				SortGrid(GridRef, GridRef.Col, 0, 0, iTab)
 
 			Case mSortDescAbs.Name
-				Dim GridRef As DradaVan = CType(mSort.Tag, DradaVan)
+				Dim GridRef As RENVEVIAGrid = CType(mSort.Tag, RENVEVIAGrid)
 				SortGrid(GridRef, GridRef.Col, 0, -1, iTab)
 			Case mCopy.Name
 				QuickGrid.CopySelection()
 			Case mProperties.Name
-				Dim GridRef As DradaVan = CType(mSort.Tag, DradaVan)
+				Dim GridRef As RENVEVIAGrid = CType(mSort.Tag, RENVEVIAGrid)
 				' RowData holds the object index. Only a positive index opens properties, as a
 				' pipe for tag "P" or a junction for tag "J".
 				Dim ObjIndex As Integer = CInt(GridRef.RowData(GridRef.MouseDownRow))

@@ -46,21 +46,21 @@ Partial Class Output_Form
     Public WithEvents BTN_TimeStep_BackOne As System.Windows.Forms.Button
     Public WithEvents LBL_TimeStep As System.Windows.Forms.Label
     Public WithEvents PIC_TimeStep As System.Windows.Forms.Panel
-    Public WithEvents GRD_PipeOutput As DradaVan
-    Public WithEvents GRD_JunctionLoss As DradaVan
+    Public WithEvents GRD_PipeOutput As RENVEVIAGrid
+    Public WithEvents GRD_JunctionLoss As RENVEVIAGrid
     Public WithEvents LST_GeneralOutput As System.Windows.Forms.ListBox
-    Public WithEvents GRD_PipeComposition As DradaVan
-    Public WithEvents GRD_JctComposition As DradaVan
-    Public WithEvents GRD_PipeConstraints As DradaVan
-    Public WithEvents GRD_PipeOptOutput As DradaVan
-    Public WithEvents GRD_CostReport As DradaVan
-    Public WithEvents GRD_PipeDBSource As DradaVan
-    Public WithEvents GRD_JunctionDBSource As DradaVan
-    Public WithEvents GRD_PipeHeatTransfer As DradaVan
-    Public WithEvents GRD_TransientPipeOutput As DradaVan
-    Public WithEvents GRD_JunctionTransient As DradaVan
-    Public WithEvents GRD_GSCVariables As DradaVan
-    Public WithEvents GRD_GSCGoals As DradaVan
-    Public WithEvents GRD_PipeInternal As DradaVan
-    Public WithEvents GRD_TransientPipeMaxMin As DradaVan
+    Public WithEvents GRD_PipeComposition As RENVEVIAGrid
+    Public WithEvents GRD_JctComposition As RENVEVIAGrid
+    Public WithEvents GRD_PipeConstraints As RENVEVIAGrid
+    Public WithEvents GRD_PipeOptOutput As RENVEVIAGrid
+    Public WithEvents GRD_CostReport As RENVEVIAGrid
+    Public WithEvents GRD_PipeDBSource As RENVEVIAGrid
+    Public WithEvents GRD_JunctionDBSource As RENVEVIAGrid
+    Public WithEvents GRD_PipeHeatTransfer As RENVEVIAGrid
+    Public WithEvents GRD_TransientPipeOutput As RENVEVIAGrid
+    Public WithEvents GRD_JunctionTransient As RENVEVIAGrid
+    Public WithEvents GRD_GSCVariables As RENVEVIAGrid
+    Public WithEvents GRD_GSCGoals As RENVEVIAGrid
+    Public WithEvents GRD_PipeInternal As RENVEVIAGrid
+    Public WithEvents GRD_TransientPipeMaxMin As RENVEVIAGrid
 End Class

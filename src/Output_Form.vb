@@ -69,7 +69,7 @@ Partial Friend Class Output_Form
     Dim QuickColumnX As Integer
     Dim QuickColumnY As Integer
     Dim ObjectText As String
-    Dim QuickGrid As DradaVan
+    Dim QuickGrid As RENVEVIAGrid
 
     Dim mvarGridTagPipe As String
     Dim mvarGridTagPipeTransient As String

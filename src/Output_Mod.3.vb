@@ -326,9 +326,9 @@ Partial Module Output_Mod
                 Next RowNo
             End With
         ElseIf TypeOf FORMOutput.ActiveControl Is C1FlexGridClassic Then
-            ' Any active FlexGrid is cast to DradaVan. The grid copies its own selection, and the
+            ' Any active FlexGrid is cast to RENVEVIAGrid. The grid copies its own selection, and the
             ' sub exits before the clipboard is cleared below.
-            Dim AFTActiveGrid As DradaVan = CType(FORMOutput.ActiveControl, DradaVan)
+            Dim AFTActiveGrid As RENVEVIAGrid = CType(FORMOutput.ActiveControl, RENVEVIAGrid)
             With AFTActiveGrid
                 .CopySelection()
             End With

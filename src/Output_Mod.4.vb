@@ -548,7 +548,7 @@ NextPF:	Next PF
 		JctParameterText = ComponentData.JctOutputParams(Index).OutputCtrlName
 	End Function
 	
-	Public Sub LoadPipeComboBox(ByRef Combo As SelteVel, ByVal Index As Integer, ByVal Units As String)
+	Public Sub LoadPipeComboBox(ByRef Combo As UnitComboBox, ByVal Index As Integer, ByVal Units As String)
 		
 		If EXE_Mode Then On Error Resume Next
 		Combo.BindStart()
@@ -579,7 +579,7 @@ NextPF:	Next PF
 		Return result
 	End Function
 	
-	Public Sub LoadPipeTransientOutputComboBox(ByRef Combo As SelteVel, ByVal Index As Integer, ByVal Units As String)
+	Public Sub LoadPipeTransientOutputComboBox(ByRef Combo As UnitComboBox, ByVal Index As Integer, ByVal Units As String)
 		
 		'Adding this routine to the standard output form pipe list boxes rather than use the defualt LoadRowRoutine, that
 		'REALLY slows things down as it loads a list box for each combo - very inefficient.
@@ -597,7 +597,7 @@ NextPF:	Next PF
 
 	End Sub
 	
-	Public Sub LoadJctComboBox(ByRef Combo As SelteVel, ByVal Index As Integer, ByVal Units As String)
+	Public Sub LoadJctComboBox(ByRef Combo As UnitComboBox, ByVal Index As Integer, ByVal Units As String)
 		
 		'Adding this routine to the standard output form pipe list boxes rather than use the defualt LoadRowRoutine, that
 		'REALLY slows things down as it loads a list box for each combo - very inefficient.

@@ -6,7 +6,7 @@ Partial Module Output_Mod
     ''' junctions, slurry and the transient tables. A parameter without units (UnitType -1), or an
     ''' object type without an output table, leaves the list empty.
     ''' </summary>
-    Friend Sub LoadOutputUnitsCombo(ByRef Combo As SelteVel, ByVal ObjType As ComponentData.objtypesEnum, ByVal Index As Integer, ByVal Units As String)
+    Friend Sub LoadOutputUnitsCombo(ByRef Combo As UnitComboBox, ByVal ObjType As ComponentData.objtypesEnum, ByVal Index As Integer, ByVal Units As String)
 
         If EXE_Mode Then On Error Resume Next
         Dim Param As OutputParameter = Nothing

@@ -103,13 +103,13 @@ Partial Friend Class Pipe_Form
     Friend WithEvents LBL_TotalKTitle As System.Windows.Forms.Label
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As ToolStripMenuItem
-    Friend WithEvents CMB_RockSoilModRigidityUnits As SelteVel
+    Friend WithEvents CMB_RockSoilModRigidityUnits As UnitComboBox
     Friend WithEvents LBL_RockSoilModRigidity As Label
     Friend WithEvents BTN_EditElevGrid As AFTButtonSplit
     Friend WithEvents FRM_Tracing As GroupBox
-    Friend WithEvents CMB_TracingPower As SelteVel
+    Friend WithEvents CMB_TracingPower As UnitComboBox
     Friend WithEvents LBL_TracingTurnsPer As Label
-    Friend WithEvents CMB_TracingFluxTurns As SelteVel
+    Friend WithEvents CMB_TracingFluxTurns As UnitComboBox
     Friend WithEvents LBL_TracingPower As Label
     Friend WithEvents LBL_TracingFluxTurns As Label
     Friend WithEvents OPT_TracingPowerTurns As RadioButton
@@ -121,7 +121,7 @@ Partial Friend Class Pipe_Form
     Friend WithEvents LBL_HTVariablePropGroup As Label
     Friend WithEvents LBL_XTS_NoHT As Label
     Friend WithEvents TXT_TemperatureOverrideValue As TextBox
-    Friend WithEvents CMB_TemperatureOverrideUnits As SelteVel
+    Friend WithEvents CMB_TemperatureOverrideUnits As UnitComboBox
     Friend WithEvents FRM_TemperatureOverride As AFTCheckedGroupBox
     Friend WithEvents BTN_TemperatureOverrideHelp As Button
     Friend WithEvents LBL_ConstHeatFluxMsg As Label
@@ -130,7 +130,7 @@ Partial Friend Class Pipe_Form
     ''' click anywhere on the control.
     ''' </summary>
     Friend WithEvents LBL_LayersInfoHelp As LinkLabel
-    Friend WithEvents CMB_EquivLengthUnits As SelteVel
+    Friend WithEvents CMB_EquivLengthUnits As UnitComboBox
     ''' <summary>
     ''' ToggleSwitch is the DevExpress editor, so its state is read through IsOn and its change is
     ''' raised by Toggled. It has no Checked or CheckedChanged like the CheckBox controls on this
@@ -156,7 +156,7 @@ Partial Friend Class Pipe_Form
     Friend WithEvents TXT_FillingDraining_InterfaceLocation As TextBox
     Friend WithEvents LBL_FillingDraining_InterfaceLocation As Label
     Friend WithEvents LBL_FillingDraining_InterfaceLocationType As Label
-    Friend WithEvents CMB_FillingDraining_InterfaceLocationUnits As SelteVel
+    Friend WithEvents CMB_FillingDraining_InterfaceLocationUnits As UnitComboBox
     Friend WithEvents OPT_FillingDraining_LiquidGasInterface As RadioButton
     Friend WithEvents CMB_FillingDraining_InterfaceLocationType As RENVEVIAComboBox
     Friend WithEvents FRM_FillingDraining_InitialGasConditions As GroupBox

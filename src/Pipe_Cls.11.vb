@@ -21,7 +21,7 @@ Partial Friend Class Pipe_Cls
 	''' just looking for the changes from FillGrid
 	'''
 	''' </remarks>
-	Friend Sub FillMDGrid(ByRef GridRow As Integer, ByRef LocalGrid As DradaVan,
+	Friend Sub FillMDGrid(ByRef GridRow As Integer, ByRef LocalGrid As RENVEVIAGrid,
 						  Optional ByRef ScenarioName As String = "")
 
 		Dim GridString As String

@@ -29,7 +29,7 @@ Partial Friend Class Pipe_Form
     Public WithEvents LBL_NumInsulations As System.Windows.Forms.Label
     Public WithEvents FRM_HeatTransfer As System.Windows.Forms.Panel
     Public WithEvents LBL_HeatFlux As System.Windows.Forms.Label
-    Public WithEvents CMB_FluidVelocity_PipeDepthUnits As SelteVel
+    Public WithEvents CMB_FluidVelocity_PipeDepthUnits As UnitComboBox
     Public WithEvents TXT_FluidVelocity_PipeDepth As System.Windows.Forms.TextBox
     Public WithEvents LBL_FluidVelocity_PipeDepth As System.Windows.Forms.Label
 
@@ -738,7 +738,7 @@ Partial Friend Class Pipe_Form
         Dim badNumber As Boolean = False
         Dim belowMinNumber As Boolean = False
 
-        Dim G As DradaVan = GRD_HeatTransfer
+        Dim G As RENVEVIAGrid = GRD_HeatTransfer
 
         If String.IsNullOrEmpty(G.EditText) = True Then
             Exit Sub

@@ -18,14 +18,14 @@ Partial Friend Class Pipe_Form
 #End Region
 
 #Region "Controls"
-    Public WithEvents CMB_WavespeedUnits As SelteVel
-    Public WithEvents CMB_ModulusElasticityUnits As SelteVel
-    Public WithEvents CMB_WallThicknessUnits As SelteVel
+    Public WithEvents CMB_WavespeedUnits As UnitComboBox
+    Public WithEvents CMB_ModulusElasticityUnits As UnitComboBox
+    Public WithEvents CMB_WallThicknessUnits As UnitComboBox
     Public WithEvents CMB_Geometry As RENVEVIAComboBox
-    Public WithEvents CMB_FrictionUnits As SelteVel
-    Public WithEvents CMB_Length As SelteVel
+    Public WithEvents CMB_FrictionUnits As UnitComboBox
+    Public WithEvents CMB_Length As UnitComboBox
     Public WithEvents LST_Summary As RENVEVIAListBox
-    Public WithEvents CMB_RefPressureUnits As SelteVel
+    Public WithEvents CMB_RefPressureUnits As UnitComboBox
     Public WithEvents LBL_PlusDynamicLosses As System.Windows.Forms.Label
 #End Region
 

@@ -106,7 +106,7 @@ Partial Friend Class Pipe_Form
         Dim TypeIndex As Integer = If(CMB_Type.SelectedItem Is Nothing, -1, CMB_Type.RENVEVIAListSelectedValue)
 
         With GRD_HeatTransfer
-            .InitDradaVan(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
             .WordWrap = False
             ' Seven columns and eight rows: header, units, fluid internal, pipe wall, three
             ' insulations and external.

@@ -408,7 +408,7 @@ Partial Friend Class Pipe_Form
 
     Private Sub GRD_HeatTransfer_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 #If Not xMA_ONLY Then
-        Dim k As DradaVan = GRD_HeatTransfer
+        Dim k As RENVEVIAGrid = GRD_HeatTransfer
         If e.Delta > 0 And k.TopRow >= 1 Then
             k.TopRow -= 5
         ElseIf e.Delta < 0 And k.BottomRow < k.Rows Then

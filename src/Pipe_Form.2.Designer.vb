@@ -4,7 +4,7 @@ Partial Class Pipe_Form
     Public WithEvents OPT_ColorDefaults_Customize As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Color As System.Windows.Forms.Panel
     Public WithEvents FRM_SizeColor As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_InitialFlowUnits As CodeBase.SelteVel
+    Public WithEvents CMB_InitialFlowUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_InitialFlow As System.Windows.Forms.TextBox
     Public WithEvents CMB_FlowParameterType As CodeBase.RENVEVIAComboBox
     Public WithEvents FRM_InitialFlow As System.Windows.Forms.GroupBox

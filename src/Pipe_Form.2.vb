@@ -3,8 +3,8 @@ Option Compare Text
 Partial Friend Class Pipe_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_FillingDraining_InitialGasPressure_UserSpecifiedUnits As CodeBase.SelteVel
-    Public WithEvents CMB_FillingDraining_InitialGasTemperature_UserSpecifiedUnits As CodeBase.SelteVel
+    Public WithEvents CMB_FillingDraining_InitialGasPressure_UserSpecifiedUnits As CodeBase.UnitComboBox
+    Public WithEvents CMB_FillingDraining_InitialGasTemperature_UserSpecifiedUnits As CodeBase.UnitComboBox
     Public WithEvents BTN_IgnoreVarianceHelp As System.Windows.Forms.Button
 
     ''' <summary>

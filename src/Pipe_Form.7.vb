@@ -7,19 +7,19 @@ Partial Friend Class Pipe_Form
     Public WithEvents TXT_WallThickness As System.Windows.Forms.TextBox
     Public WithEvents TXT_PoissonRatio As System.Windows.Forms.TextBox
     Public WithEvents CMB_Material As RENVEVIAComboBox
-    Public WithEvents CMB_NonCylinder1Units As SelteVel
+    Public WithEvents CMB_NonCylinder1Units As UnitComboBox
     Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NonCylinder2Units As SelteVel
+    Public WithEvents CMB_NonCylinder2Units As UnitComboBox
     Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
     Public WithEvents CMB_Size As RENVEVIAComboBox
     Public WithEvents CMB_Type As RENVEVIAComboBox
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InnerDiameterUnits As SelteVel
+    Public WithEvents CMB_InnerDiameterUnits As UnitComboBox
     Public WithEvents LBL_Type As System.Windows.Forms.Label
     Public WithEvents TXT_TAmb As System.Windows.Forms.TextBox
-    Public WithEvents CMB_TAmbUnits As SelteVel
+    Public WithEvents CMB_TAmbUnits As UnitComboBox
     Public WithEvents TXT_HeatFlux As System.Windows.Forms.TextBox
-    Public WithEvents CMB_HeatFluxUnits As SelteVel
+    Public WithEvents CMB_HeatFluxUnits As UnitComboBox
 
     '==============================================================================
 

@@ -23,10 +23,10 @@ Partial Friend Class Pipe_Form
     Public WithEvents TXT_Length As System.Windows.Forms.TextBox
     Public WithEvents TXT_TotalK As System.Windows.Forms.TextBox
     Public WithEvents CMB_InsulationType As RENVEVIAComboBox
-    Public WithEvents CMB_InsulationThicknessUnits As SelteVel
+    Public WithEvents CMB_InsulationThicknessUnits As UnitComboBox
     Public WithEvents TXT_InsulationThickness As System.Windows.Forms.TextBox
     Public WithEvents CMB_NumInsulations As RENVEVIAComboBox
-    Public WithEvents GRD_HeatTransfer As DradaVan
+    Public WithEvents GRD_HeatTransfer As RENVEVIAGrid
     Public WithEvents TXT_RockSoilModRigidity As System.Windows.Forms.TextBox
     Public WithEvents TXT_TracingPower As System.Windows.Forms.TextBox
     Public WithEvents TXT_TracingFluxTurns As System.Windows.Forms.TextBox

@@ -28,7 +28,7 @@ Partial Class Pipe_Form
     Public WithEvents FRM_SpecialLoss As System.Windows.Forms.GroupBox
     Public WithEvents CHK_UsePipeElev As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowElevGraph As System.Windows.Forms.Button
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents GRD_PipeElev As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_ElevationUnits As System.Windows.Forms.Label
     Public WithEvents LBL_NumIntermediateElevations As System.Windows.Forms.Label

@@ -454,7 +454,7 @@ ErrorHandler:
     ''' Same as the RENVEVIAComboBox overload, with the material name also passed as the second
     ''' value.
     ''' </summary>
-    Friend Sub LoadPipeMaterialsIntoList(ByRef Combo1 As SelteVel, Optional ByRef ShowUnspecified As Boolean = False, Optional ByRef ShowOnlyCylindrical As Boolean = False, Optional ByVal ShowNone As Boolean = False)
+    Friend Sub LoadPipeMaterialsIntoList(ByRef Combo1 As UnitComboBox, Optional ByRef ShowUnspecified As Boolean = False, Optional ByRef ShowOnlyCylindrical As Boolean = False, Optional ByVal ShowNone As Boolean = False)
         'Modifies: the value for cmbConnectID (connecting pipe number),
         '          PipeMatName and the materials structure
         '          IF pipe is in the materials database

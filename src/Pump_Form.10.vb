@@ -10,7 +10,7 @@ Partial Friend Class Pump_Form
 	'local instance for current junction data
 	
 	Public WithEvents LBL_ImpellerTrimUnits As System.Windows.Forms.Label
-	Public WithEvents CMB_CloseVelocityUnits As SelteVel
+	Public WithEvents CMB_CloseVelocityUnits As UnitComboBox
 	
 	Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
 		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)

@@ -13,8 +13,8 @@ Partial Friend Class Pump_Form
     Public WithEvents OPT_Type_MassFlowFixed As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Thermal_Adiabatic As System.Windows.Forms.RadioButton
     Public WithEvents CMB_FlowTypeSlurry As RENVEVIAComboBox
-    Public WithEvents CMB_NominalEfficiencyUnits As SelteVel
-    Public WithEvents CMB_FlowPressureUnits As SelteVel
+    Public WithEvents CMB_NominalEfficiencyUnits As UnitComboBox
+    Public WithEvents CMB_FlowPressureUnits As UnitComboBox
     Public WithEvents CMB_ControlFlowTypeSlurry As RENVEVIAComboBox
     Public WithEvents FRM_ControlExceed As System.Windows.Forms.GroupBox
     Public WithEvents FRM_StagnationControl As System.Windows.Forms.GroupBox

@@ -2,7 +2,7 @@ Partial Class Pump_Form
     Inherits System.Windows.Forms.Form
 
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As CodeBase.SelteVel
+    Public WithEvents CMB_EventValueUnits_FirstEvent As CodeBase.UnitComboBox
     Public WithEvents CMB_EventParameter_FirstEvent As CodeBase.RENVEVIAComboBox
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
@@ -12,7 +12,7 @@ Partial Class Pump_Form
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_FirstEvent As CodeBase.RENVEVIATabPage
     Public WithEvents CMB_EventParameter_SecondEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As CodeBase.SelteVel
+    Public WithEvents CMB_EventValueUnits_SecondEvent As CodeBase.UnitComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
     Public WithEvents CMB_EventFirstLocation_SecondEvent As CodeBase.RENVEVIAComboBox
     Public WithEvents CMB_EventFirstObject_SecondEvent As CodeBase.RENVEVIAComboBox
@@ -28,7 +28,7 @@ Partial Class Pump_Form
     Public WithEvents TAB_Event_SecondEvent As CodeBase.RENVEVIATabPage
     Public WithEvents TXT_RatedSpeed As System.Windows.Forms.TextBox
     Public WithEvents TXT_Inertia As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InertiaUnits As CodeBase.SelteVel
+    Public WithEvents CMB_InertiaUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_NumAngleIncr As System.Windows.Forms.TextBox
     Public WithEvents CMB_FourQuadDataSource As CodeBase.RENVEVIAComboBox
     Public WithEvents OPT_AngleType_A As System.Windows.Forms.RadioButton
@@ -62,5 +62,5 @@ Partial Class Pump_Form
     Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
     Public WithEvents LBL_DesignFactor As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_ShaftSizeUnits As CodeBase.SelteVel
+    Public WithEvents CMB_ShaftSizeUnits As CodeBase.UnitComboBox
 End Class

@@ -219,7 +219,7 @@ Partial Friend Class Pump_Form
 	Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
 	Public WithEvents TXT_NPSHRefElevation As System.Windows.Forms.TextBox
 	Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-	Public WithEvents CMB_ElevationUnits As SelteVel
+	Public WithEvents CMB_ElevationUnits As UnitComboBox
 	Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
 	Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
 	Public WithEvents LBL_NPSHElevation As System.Windows.Forms.Label
@@ -233,7 +233,7 @@ Partial Friend Class Pump_Form
 	Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_PreventBackRotation As System.Windows.Forms.CheckBox
 	Public WithEvents TXT_SubmergedPressure As System.Windows.Forms.TextBox
-	Public WithEvents CMB_SubmergedPressureUnits As SelteVel
+	Public WithEvents CMB_SubmergedPressureUnits As UnitComboBox
 	Public WithEvents OPT_SubmergedPressureType_Head As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_SubmergedPressureType_Pressure As System.Windows.Forms.RadioButton
 	Public WithEvents LBL_SubmergedPressure As System.Windows.Forms.Label

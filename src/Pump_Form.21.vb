@@ -11,7 +11,7 @@ Partial Friend Class Pump_Form
     Implements Junction_Mod.iCommonJunctionForm
     Implements Junction_Mod.iCommonJunctionTransientform
 
-    Public WithEvents CMB_SubmergedDepthUnits As SelteVel
+    Public WithEvents CMB_SubmergedDepthUnits As UnitComboBox
     Public WithEvents LBL_SubmergedDepth As System.Windows.Forms.Label
 
 #Region "Common Controls Code"

@@ -15,13 +15,13 @@ Partial Class Pump_Form
 
 #Region "Declarations"
 
-    Public WithEvents CMB_RodLengthUnits As SelteVel
+    Public WithEvents CMB_RodLengthUnits As UnitComboBox
     Public WithEvents TXT_RodLength As TextBox
-    Public WithEvents CMB_StrokeUnits As SelteVel
+    Public WithEvents CMB_StrokeUnits As UnitComboBox
     Public WithEvents TXT_Stroke As TextBox
     Public WithEvents OPT_EstimateValveTiming As System.Windows.Forms.RadioButton
     Public WithEvents OPT_UserSpecifiedValveTiming As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_PressureRiseUnits_EstTiming As SelteVel
+    Public WithEvents CMB_PressureRiseUnits_EstTiming As UnitComboBox
 
 #Region "Enumerations"
 

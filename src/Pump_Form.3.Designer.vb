@@ -4,10 +4,10 @@ Partial Class Pump_Form
     Public WithEvents TXT_ShaftSize As System.Windows.Forms.TextBox
     Public WithEvents FRM_ShaftSize As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
@@ -24,7 +24,7 @@ Partial Class Pump_Form
     Public WithEvents OPT_BEPFlow_UserSpecified As System.Windows.Forms.RadioButton
     Public WithEvents OPT_BEPFlow_Calculated As System.Windows.Forms.RadioButton
     Public WithEvents TXT_MaxEffFlowRate As System.Windows.Forms.TextBox
-    Public WithEvents CMB_MaxEffFlowRateUnits As SelteVel
+    Public WithEvents CMB_MaxEffFlowRateUnits As UnitComboBox
     Public WithEvents FRM_BEPFlow As System.Windows.Forms.GroupBox
     Public WithEvents OPT_HeadCorrection_AssumeFlowAtBEP As System.Windows.Forms.RadioButton
     Public WithEvents OPT_HeadCorrection_BaseCorrectionOnBEP As System.Windows.Forms.RadioButton
@@ -32,7 +32,7 @@ Partial Class Pump_Form
     Public WithEvents TXT_RatedPumpSpeedRPM As System.Windows.Forms.TextBox
     Public WithEvents LBL_RatedPumpSpeedRPM As System.Windows.Forms.Label
     Public WithEvents FRM_Viscosity As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_EffPowerUnits As SelteVel
+    Public WithEvents CMB_EffPowerUnits As UnitComboBox
     Public WithEvents GRD_EfficiencyData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_EffPowerUnits As System.Windows.Forms.Label
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
@@ -44,7 +44,7 @@ Partial Class Pump_Form
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
     Public WithEvents TXT_MinImpellerDia As System.Windows.Forms.TextBox
     Public WithEvents TXT_MaxImpellerDia As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ImpellerDiaUnits As SelteVel
+    Public WithEvents CMB_ImpellerDiaUnits As UnitComboBox
     Public WithEvents LBL_MinImpellerDia As System.Windows.Forms.Label
     Public WithEvents LBL_MaxImpellerDia As System.Windows.Forms.Label
     Public WithEvents FRM_ImpellerDia As System.Windows.Forms.GroupBox

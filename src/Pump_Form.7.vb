@@ -9,7 +9,7 @@ Partial Friend Class Pump_Form
 
     Public WithEvents TXT_PolytropicConstant As System.Windows.Forms.TextBox
     Public WithEvents TXT_NominalEfficiency As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ControlSetpointUnits As SelteVel
+    Public WithEvents CMB_ControlSetpointUnits As UnitComboBox
     Public WithEvents FRM_Control As System.Windows.Forms.GroupBox
     Public WithEvents FRM_Speed As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Type_FixedCompressionRatio As System.Windows.Forms.RadioButton

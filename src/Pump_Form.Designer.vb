@@ -5,7 +5,7 @@ Partial Class Pump_Form
     Public WithEvents OPT_EffDerating_UserSpecified As System.Windows.Forms.RadioButton
     Public WithEvents FRM_EffDerating As System.Windows.Forms.GroupBox
     Public WithEvents FRM_DeratingMethod As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_DerateImpellerSizeUnits As SelteVel
+    Public WithEvents CMB_DerateImpellerSizeUnits As UnitComboBox
     Public WithEvents TXT_DerateImpellerSize As System.Windows.Forms.TextBox
     Public WithEvents TXT_DeratePercentFines As System.Windows.Forms.TextBox
     Public WithEvents OPT_DeratingImpellerLink_LinkToPumpCurve As System.Windows.Forms.RadioButton
@@ -16,7 +16,7 @@ Partial Class Pump_Form
     Public WithEvents FRM_DeratingData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_DeRating As RENVEVIATabPage
-    Public WithEvents CMB_TorqueUnits As SelteVel
+    Public WithEvents CMB_TorqueUnits As UnitComboBox
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox

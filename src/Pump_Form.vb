@@ -42,11 +42,11 @@ Partial Friend Class Pump_Form
     Friend WithEvents LBL_ThermalComment As System.Windows.Forms.Label
     Friend WithEvents OPT_DeltaPressureType_Head As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_DeltaPressureType_Pressure As System.Windows.Forms.RadioButton
-    Friend WithEvents CMB_DeltaPressureUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_DeltaPressureUnits As CodeBase.UnitComboBox
     Friend WithEvents LBL_CloseVelocity As System.Windows.Forms.Label
     Friend WithEvents LBL_DeltaPressure As System.Windows.Forms.Label
     Friend WithEvents TXT_NominalNPSH As System.Windows.Forms.TextBox
-    Friend WithEvents CMB_NominalNPSHUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_NominalNPSHUnits As CodeBase.UnitComboBox
     Friend WithEvents LBL_NominalNPSHOption As System.Windows.Forms.Label
     Friend WithEvents LBL_NominalEfficiencyOption As System.Windows.Forms.Label
     Friend WithEvents LBL_NominalNPSH As System.Windows.Forms.Label
@@ -77,7 +77,7 @@ Partial Friend Class Pump_Form
     Friend WithEvents OPT_HeatAddedType_PercentOfInefficiency As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_HeatAddedType_PercentOfIdeal As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_HeatAddedType_UserSpecified As System.Windows.Forms.RadioButton
-    Friend WithEvents CMB_ThermalPercentageUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_ThermalPercentageUnits As CodeBase.UnitComboBox
     Friend WithEvents FRM_Thermal As System.Windows.Forms.GroupBox
     Friend WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Friend WithEvents TAB_Thermal As CodeBase.RENVEVIATabPage
@@ -108,7 +108,7 @@ Partial Friend Class Pump_Form
     Friend WithEvents mEfficiencyVsFlow As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mPowerVsFlow As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TXT_SubmergedTemperature As System.Windows.Forms.TextBox
-    Friend WithEvents CMB_SubmergedTemperatureUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_SubmergedTemperatureUnits As CodeBase.UnitComboBox
     Friend WithEvents LBL_SubmergedTemperature As System.Windows.Forms.Label
     Friend WithEvents TAB_DesignAlerts As CodeBase.RENVEVIATabPage
     Friend WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
@@ -186,7 +186,7 @@ Partial Friend Class Pump_Form
     ''' </summary>
     Friend WithEvents TIM_AnimDiag As System.Windows.Forms.Timer
     Friend WithEvents LBL_PAT As System.Windows.Forms.Label
-    Friend WithEvents CMB_InertRotUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_InertRotUnits As CodeBase.UnitComboBox
     Friend WithEvents BTN_Help_PumpBehavior As System.Windows.Forms.Button
     Friend WithEvents OPT_FixedCond_Periodic_Simple As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_FixedCond_Fixed As System.Windows.Forms.RadioButton
@@ -198,7 +198,7 @@ Partial Friend Class Pump_Form
     Friend WithEvents TXT_FixedCond_PeriodicRPM As System.Windows.Forms.TextBox
     Friend WithEvents PNL_FixedCond_PeriodicControls As System.Windows.Forms.Panel
     Friend WithEvents CMB_FixedCond_NomFlowSlurry As CodeBase.RENVEVIAComboBox
-    Friend WithEvents CMB_FixedCond_NomFlowUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_FixedCond_NomFlowUnits As CodeBase.UnitComboBox
     Friend WithEvents FRM_PeriodicGraph As System.Windows.Forms.GroupBox
     Friend WithEvents GRA_Periodic As CodeBase.RENVEVIAGraph
     Friend WithEvents TRK_4QOP As CodeBase.AFTTrackBar
@@ -232,7 +232,7 @@ Partial Friend Class Pump_Form
     Friend WithEvents LBL_Trans_Startup_RatedSpeed As System.Windows.Forms.Label
     Friend WithEvents LBL_RodLength As System.Windows.Forms.Label
     Friend WithEvents LBL_Stroke As System.Windows.Forms.Label
-    Friend WithEvents CMB_BoreUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_BoreUnits As CodeBase.UnitComboBox
     Friend WithEvents TXT_Bore As System.Windows.Forms.TextBox
     Friend WithEvents LBL_Bore As System.Windows.Forms.Label
     Friend WithEvents BTN_Category_PAT_Temp As System.Windows.Forms.Button
@@ -260,15 +260,15 @@ Partial Friend Class Pump_Form
     Friend WithEvents RenveviaPanel1 As CodeBase.AFTPanel
     Friend WithEvents FRM_PDCompressorType As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_FixedFlowRate As System.Windows.Forms.RadioButton
-    Friend WithEvents CMB_CylinderClearanceUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_CylinderClearanceUnits As CodeBase.UnitComboBox
     Friend WithEvents LBL_CylinderClearance As System.Windows.Forms.Label
     Friend WithEvents TXT_CylinderClearance As System.Windows.Forms.TextBox
     Friend WithEvents FRM_ValveTiming As System.Windows.Forms.GroupBox
     Friend WithEvents LBL_LayersInfoHelp As System.Windows.Forms.LinkLabel
-    Friend WithEvents CMB_CrankEndClearanceUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_CrankEndClearanceUnits As CodeBase.UnitComboBox
     Friend WithEvents LBL_CrankEndClearance As System.Windows.Forms.Label
     Friend WithEvents TXT_CrankEndClearance As System.Windows.Forms.TextBox
-    Friend WithEvents CMB_RecipRodDiameterUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_RecipRodDiameterUnits As CodeBase.UnitComboBox
     Friend WithEvents TXT_RecipRodDiameter As System.Windows.Forms.TextBox
     Friend WithEvents LBL_RecipRodDiameter As System.Windows.Forms.Label
     Friend WithEvents OPT_RecipSingleActing As System.Windows.Forms.RadioButton
@@ -281,7 +281,7 @@ Partial Friend Class Pump_Form
     Friend WithEvents LBL_RecipPressureRatio As System.Windows.Forms.Label
     Friend WithEvents TXT_RecipPressureRatio As System.Windows.Forms.TextBox
     Friend WithEvents IMG_RecipCylinder As System.Windows.Forms.PictureBox
-    Friend WithEvents CMB_RecipCylinderArrangement As CodeBase.SelteVel
+    Friend WithEvents CMB_RecipCylinderArrangement As CodeBase.UnitComboBox
     Friend WithEvents BTN_Help_ValveTiming As System.Windows.Forms.Button
     Friend WithEvents BTN_Help_RecipInitialConditions As System.Windows.Forms.Button
     Friend WithEvents BTN_Help_RecipCompressorConfig As System.Windows.Forms.Button

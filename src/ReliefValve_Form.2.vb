@@ -49,7 +49,7 @@ Partial Friend Class ReliefValve_Form
 
 
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As CodeBase.SelteVel
+    Public WithEvents CMB_ElevationUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -74,7 +74,7 @@ Partial Friend Class ReliefValve_Form
     Public WithEvents TXT_FL As System.Windows.Forms.TextBox
     Public WithEvents TXT_FD As System.Windows.Forms.TextBox
     Public WithEvents TXT_ID As System.Windows.Forms.TextBox
-    Public WithEvents CMB_IDUnits As CodeBase.SelteVel
+    Public WithEvents CMB_IDUnits As CodeBase.UnitComboBox
     Public WithEvents BTN_FLInfo As System.Windows.Forms.Button
     Public WithEvents BTN_FDInfo As System.Windows.Forms.Button
     Public WithEvents BTN_IDInfo As System.Windows.Forms.Button
@@ -88,12 +88,12 @@ Partial Friend Class ReliefValve_Form
     Public WithEvents LBL_FDOptional As System.Windows.Forms.Label
     Public WithEvents LBL_IDOptional As System.Windows.Forms.Label
     Public WithEvents FRM_Loss As System.Windows.Forms.Panel
-    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.UnitComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
 End Class

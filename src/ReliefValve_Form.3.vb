@@ -28,13 +28,13 @@ Partial Class ReliefValve_Form
     Public WithEvents GRD_Cv_Xt As C1FlexGridClassic
     Public WithEvents LBL_OpenPctOptionalData As Label
     Public WithEvents TXT_ExitTemperature As TextBox
-    Public WithEvents CMB_ExitTemperatureUnits As SelteVel
+    Public WithEvents CMB_ExitTemperatureUnits As UnitComboBox
     Public WithEvents LBL_ExitTemperature As Label
     Public WithEvents FRM_FillingDrainingVentProperties As GroupBox
     Public WithEvents TXT_FillingDrainingGasTemperature As TextBox
-    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As SelteVel
+    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As UnitComboBox
     Public WithEvents TXT_FillingDrainingGasCdA As TextBox
-    Public WithEvents CMB_FillingDrainingGasCdAUnits As SelteVel
+    Public WithEvents CMB_FillingDrainingGasCdAUnits As UnitComboBox
 
     ''' <summary>
     ''' Shared code calls setup through the interface. This member only forwards to
@@ -150,7 +150,7 @@ Partial Class ReliefValve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -162,13 +162,13 @@ Partial Class ReliefValve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get

@@ -11,7 +11,7 @@ Partial Friend Class ReliefValve_Form
 		Me.TIM_ButtonFlash = New System.Windows.Forms.Timer(components)
 		Me.FRM_Elevation = New System.Windows.Forms.GroupBox
 		Me.TXT_Elevation = New System.Windows.Forms.TextBox
-		Me.CMB_ElevationUnits = New CodeBase.SelteVel
+		Me.CMB_ElevationUnits = New CodeBase.UnitComboBox
 		Me.TXT_ElevationOut = New System.Windows.Forms.TextBox
 		Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox
 		Me.LBL_ElevationIn = New System.Windows.Forms.Label
@@ -58,7 +58,7 @@ Partial Friend Class ReliefValve_Form
 		Me.LBL_PressureControlType = New System.Windows.Forms.Label
 		Me.FRM_ExitPressure = New System.Windows.Forms.GroupBox
 		Me.TXT_BackPressure = New System.Windows.Forms.TextBox
-		Me.CMB_BackPressureUnits = New CodeBase.SelteVel
+		Me.CMB_BackPressureUnits = New CodeBase.UnitComboBox
 		Me.LBL_BackPressure = New System.Windows.Forms.Label
 		Me.FRM_Pressure = New System.Windows.Forms.GroupBox
 		Me.CHK_ConstantBackpressure = New System.Windows.Forms.CheckBox
@@ -66,15 +66,15 @@ Partial Friend Class ReliefValve_Form
 		Me.PIC_Overpressure = New System.Windows.Forms.PictureBox
 		Me.PIC_SetPressure = New System.Windows.Forms.PictureBox
 		Me.PIC_Blowdown = New System.Windows.Forms.PictureBox
-		Me.CMB_PressureUnits = New CodeBase.SelteVel
+		Me.CMB_PressureUnits = New CodeBase.UnitComboBox
 		Me.TXT_Pressure = New System.Windows.Forms.TextBox
 		Me.LBL_OverPressure = New System.Windows.Forms.Label
 		Me.TXT_Overpressure = New System.Windows.Forms.TextBox
 		Me.LBL_PressureControl = New System.Windows.Forms.Label
-		Me.CMB_OverpressureUnits = New CodeBase.SelteVel
+		Me.CMB_OverpressureUnits = New CodeBase.UnitComboBox
 		Me.TXT_BlowdownPressure = New System.Windows.Forms.TextBox
 		Me.LBL_BlowdownPressure = New System.Windows.Forms.Label
-		Me.CMB_BlowdownPressureUnits = New CodeBase.SelteVel
+		Me.CMB_BlowdownPressureUnits = New CodeBase.UnitComboBox
 		Me.OPT_PressureControlType_Pressure = New System.Windows.Forms.RadioButton
 		Me.OPT_PressureControlType_Head = New System.Windows.Forms.RadioButton
 		Me.FRM_RemoteSensing = New System.Windows.Forms.GroupBox
@@ -88,9 +88,9 @@ Partial Friend Class ReliefValve_Form
 		Me.LBL_RemoteSetpoint_Low = New System.Windows.Forms.Label
 		Me.TXT_RemoteSetpoint_Low = New System.Windows.Forms.TextBox
 		Me.LBL_RemoteSetpoint_High = New System.Windows.Forms.Label
-		Me.CMB_RemoteSetpointUnits_Low = New CodeBase.SelteVel
+		Me.CMB_RemoteSetpointUnits_Low = New CodeBase.UnitComboBox
 		Me.TXT_RemoteSetpoint_High = New System.Windows.Forms.TextBox
-		Me.CMB_RemoteSetpointUnits_High = New CodeBase.SelteVel
+		Me.CMB_RemoteSetpointUnits_High = New CodeBase.UnitComboBox
 		Me.TAB_LossModel = New CodeBase.RENVEVIATabPage
 		Me.Panel4 = New System.Windows.Forms.Panel
 		Me.TAB_Curve = New CodeBase.RENVEVIATab
@@ -110,7 +110,7 @@ Partial Friend Class ReliefValve_Form
 		Me.LBL_MultiplierDiameterUnits = New System.Windows.Forms.Label
 		Me.GRD_LossMultiplier = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.LBL_OptionalColor = New System.Windows.Forms.Label
-		Me.CMB_MultiplierDiameterUnits = New CodeBase.SelteVel
+		Me.CMB_MultiplierDiameterUnits = New CodeBase.UnitComboBox
 		Me.TXT_Check = New System.Windows.Forms.TextBox
 		Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button
 		Me.BTN_GetNominalID = New System.Windows.Forms.Button
@@ -141,7 +141,7 @@ Partial Friend Class ReliefValve_Form
 		Me.OPT_Loss_KConstant = New System.Windows.Forms.RadioButton
 		Me.OPT_Loss_CvConstant = New System.Windows.Forms.RadioButton
 		Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox
-		Me.CMB_RestrictedAreaUnits = New CodeBase.SelteVel
+		Me.CMB_RestrictedAreaUnits = New CodeBase.UnitComboBox
 		Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox
 		Me.FRM_CdALoss = New System.Windows.Forms.Panel
 		Me.FRM_OrificeAreaDataSource = New System.Windows.Forms.GroupBox
@@ -153,7 +153,7 @@ Partial Friend Class ReliefValve_Form
 		Me.LBL_CdA = New System.Windows.Forms.Label
 		Me.TXT_OrificeCd = New System.Windows.Forms.TextBox
 		Me.LBL_OrificeCd = New System.Windows.Forms.Label
-		Me.CMB_OrificeEffArea_Units = New CodeBase.SelteVel
+		Me.CMB_OrificeEffArea_Units = New CodeBase.UnitComboBox
 		Me.TXT_OrificeEffArea = New System.Windows.Forms.TextBox
 		Me.LBL_OrificeEffArea = New System.Windows.Forms.Label
 		Me.FRM_RateLimits = New System.Windows.Forms.GroupBox
@@ -170,7 +170,7 @@ Partial Friend Class ReliefValve_Form
 		Me.TXT_FL = New System.Windows.Forms.TextBox
 		Me.TXT_FD = New System.Windows.Forms.TextBox
 		Me.TXT_ID = New System.Windows.Forms.TextBox
-		Me.CMB_IDUnits = New CodeBase.SelteVel
+		Me.CMB_IDUnits = New CodeBase.UnitComboBox
 		Me.BTN_FLInfo = New System.Windows.Forms.Button
 		Me.BTN_FDInfo = New System.Windows.Forms.Button
 		Me.BTN_IDInfo = New System.Windows.Forms.Button
@@ -187,7 +187,7 @@ Partial Friend Class ReliefValve_Form
 		Me.FRM_BaseAreaType = New System.Windows.Forms.GroupBox
 		Me.CMB_BaseAreaType = New CodeBase.RENVEVIAComboBox
 		Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox
-		Me.CMB_UserBaseAreaUnits = New CodeBase.SelteVel
+		Me.CMB_UserBaseAreaUnits = New CodeBase.UnitComboBox
 		Me.TAB_Transient = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.FRM_ApplyTransient = New System.Windows.Forms.GroupBox
@@ -212,11 +212,11 @@ Partial Friend Class ReliefValve_Form
 		Me.FRM_FillingDrainingVentProperties = New System.Windows.Forms.GroupBox
 		Me.LBL_FillingDrainingGasTemperature = New System.Windows.Forms.Label
 		Me.TXT_FillingDrainingGasTemperature = New System.Windows.Forms.TextBox
-		Me.CMB_FillingDrainingGasTemperatureUnits = New CodeBase.SelteVel
+		Me.CMB_FillingDrainingGasTemperatureUnits = New CodeBase.UnitComboBox
 		Me.LBL_FillingDrainingGasCdA = New System.Windows.Forms.Label
 		Me.CHK_FillingDrainingVentProperties = New System.Windows.Forms.CheckBox
 		Me.TXT_FillingDrainingGasCdA = New System.Windows.Forms.TextBox
-		Me.CMB_FillingDrainingGasCdAUnits = New CodeBase.SelteVel
+		Me.CMB_FillingDrainingGasCdAUnits = New CodeBase.UnitComboBox
 		Me.LBL_LayersInfoHelp = New System.Windows.Forms.LinkLabel
 		Me.FRM_Cv_Xt = New System.Windows.Forms.GroupBox
 		Me.BTN_EditPctOpenGrid = New CodeBase.AFTButtonSplit
@@ -235,8 +235,8 @@ Partial Friend Class ReliefValve_Form
 		Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton
 		Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton
 		Me.TXT_InitialPressure = New System.Windows.Forms.TextBox
-		Me.CMB_InitialPressureUnits = New CodeBase.SelteVel
-		Me.CMB_InitialTemperatureUnits = New CodeBase.SelteVel
+		Me.CMB_InitialPressureUnits = New CodeBase.UnitComboBox
+		Me.CMB_InitialTemperatureUnits = New CodeBase.UnitComboBox
 		Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox
 		Me.LBL_InitialTemperature = New System.Windows.Forms.Label
 		Me.LBL_InitialPressure = New System.Windows.Forms.Label
@@ -292,7 +292,7 @@ Partial Friend Class ReliefValve_Form
 		Me.CMB_CustomList = New CodeBase.RENVEVIAComboBox
 		Me.PNL_ExitTemperature = New System.Windows.Forms.Panel
 		Me.TXT_ExitTemperature = New System.Windows.Forms.TextBox
-		Me.CMB_ExitTemperatureUnits = New CodeBase.SelteVel
+		Me.CMB_ExitTemperatureUnits = New CodeBase.UnitComboBox
 		Me.LBL_ExitTemperature = New System.Windows.Forms.Label
 		Me.TTP_InputInvalid = New System.Windows.Forms.ToolTip(components)
 		Me.FRM_Elevation.SuspendLayout()

@@ -65,7 +65,7 @@ Partial Friend Class ReliefValve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -165,11 +165,11 @@ Partial Friend Class ReliefValve_Form
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits As SelteVel Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits As UnitComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             cCMB_MultiplierDiameterUnits = CMB_MultiplierDiameterUnits
         End Get
-        Set(Value As SelteVel)
+        Set(Value As UnitComboBox)
             CMB_MultiplierDiameterUnits = Value
         End Set
     End Property
@@ -215,7 +215,7 @@ Partial Friend Class ReliefValve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits As SelteVel Implements iFillingDraining.cCMB_FillingDrainingGasCdAUnits
+    Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits As UnitComboBox Implements iFillingDraining.cCMB_FillingDrainingGasCdAUnits
         Get
             cCMB_FillingDrainingGasCdAUnits = CMB_FillingDrainingGasCdAUnits
         End Get
@@ -227,7 +227,7 @@ Partial Friend Class ReliefValve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits As SelteVel Implements iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
+    Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits As UnitComboBox Implements iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
         Get
             cCMB_FillingDrainingGasTemperatureUnits = CMB_FillingDrainingGasTemperatureUnits
         End Get

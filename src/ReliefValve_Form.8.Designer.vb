@@ -36,9 +36,9 @@ Partial Class ReliefValve_Form
     Friend WithEvents LBL_RemoteSetpoint_Low As System.Windows.Forms.Label
     Public WithEvents TXT_RemoteSetpoint_Low As System.Windows.Forms.TextBox
     Friend WithEvents LBL_RemoteSetpoint_High As System.Windows.Forms.Label
-    Public WithEvents CMB_RemoteSetpointUnits_Low As SelteVel
+    Public WithEvents CMB_RemoteSetpointUnits_Low As UnitComboBox
     Public WithEvents TXT_RemoteSetpoint_High As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RemoteSetpointUnits_High As SelteVel
+    Public WithEvents CMB_RemoteSetpointUnits_High As UnitComboBox
 
     Friend WithEvents LBL_SurgeAnticipation As System.Windows.Forms.Label
     Friend WithEvents CHK_SurgeAnticipation As System.Windows.Forms.CheckBox
@@ -48,5 +48,5 @@ Partial Class ReliefValve_Form
     Public WithEvents LBL_CdA As System.Windows.Forms.Label
     Public WithEvents TXT_OrificeCd As System.Windows.Forms.TextBox
     Public WithEvents LBL_OrificeCd As System.Windows.Forms.Label
-    Public WithEvents CMB_OrificeEffArea_Units As SelteVel
+    Public WithEvents CMB_OrificeEffArea_Units As UnitComboBox
 End Class

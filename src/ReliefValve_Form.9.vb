@@ -13,8 +13,8 @@ Partial Class ReliefValve_Form
 #Region "  -------------------------- CONTROLS --------------------------------  "
     Public WithEvents LBL_JctNumber As Label
     Public WithEvents CMB_RemotePipe As RENVEVIAComboBox
-    Public WithEvents CMB_BlowdownPressureUnits As SelteVel
-    Public WithEvents CMB_OverpressureUnits As SelteVel
+    Public WithEvents CMB_BlowdownPressureUnits As UnitComboBox
+    Public WithEvents CMB_OverpressureUnits As UnitComboBox
 #End Region
 
 #Region "  ------------------- Form Specific -------------------  "

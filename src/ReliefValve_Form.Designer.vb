@@ -2,8 +2,8 @@ Partial Class ReliefValve_Form
     Inherits System.Windows.Forms.Form
     Implements Junction_Mod.iCommonJunctionForm, Junction_Mod.iSpecWinCurveData, Junction_Mod.iSpecWinOptimization, Junction_Mod.iFillingDraining
 
-    Public WithEvents CMB_BackPressureUnits As SelteVel
-    Public WithEvents CMB_PressureUnits As SelteVel
+    Public WithEvents CMB_BackPressureUnits As UnitComboBox
+    Public WithEvents CMB_PressureUnits As UnitComboBox
     Public WithEvents TXT_Pressure As TextBox
     Public WithEvents LBL_BackPressure As Label
     Public WithEvents LBL_PressureControl As Label
@@ -15,7 +15,7 @@ Partial Class ReliefValve_Form
     Public WithEvents LBL_MultiplierDiameterUnits As Label
     Public WithEvents LBL_OptionalColor As Label
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents CMB_MultiplierDiameterUnits As UnitComboBox
     Public WithEvents TXT_Check As TextBox
     Public WithEvents BTN_ScaleMultiplier As Button
     Public WithEvents BTN_GetNominalID As Button

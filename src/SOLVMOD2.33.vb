@@ -312,7 +312,7 @@ Partial Module SOLVMOD2
         .Visible = False
         .Rows = 1
         .Tag = FORMOutput.GridTagPipeInternal
-        .InitDradaVan(FORMOutput.Name, True)
+        .InitRENVEVIAGrid(FORMOutput.Name, True)
         .Enabled = True
 
         .Rows = TotalAxialPoints + 1

@@ -36,7 +36,7 @@ Partial Class ScenarioCompareSelect_UC
     Public WithEvents BTN_NoPipeParams As System.Windows.Forms.Button
     Public WithEvents BTN_AllPipeParams As System.Windows.Forms.Button
     Public WithEvents BTN_InvertPipeParams As System.Windows.Forms.Button
-    Friend WithEvents GRD_MDPipes As DradaVan
+    Friend WithEvents GRD_MDPipes As RENVEVIAGrid
     Friend WithEvents Label6 As Label
     Friend WithEvents Label5 As Label
     Friend WithEvents Label4 As Label

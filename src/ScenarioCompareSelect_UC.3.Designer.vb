@@ -1,8 +1,8 @@
 Partial Class ScenarioCompareSelect_UC
     Inherits System.Windows.Forms.UserControl
 
-    Friend WithEvents GRD_MDJcts As DradaVan
-    Friend WithEvents GRD_General As DradaVan
+    Friend WithEvents GRD_MDJcts As RENVEVIAGrid
+    Friend WithEvents GRD_General As RENVEVIAGrid
     Public WithEvents BTN_SelectNone_General As Button
     Public WithEvents BTN_SelectAll_General As Button
     Public WithEvents BTN_SelectInvert_General As Button
@@ -29,8 +29,8 @@ Partial Class ScenarioCompareSelect_UC
     Public WithEvents OPT_ShowPipes_CollapseAll As RadioButton
     Public WithEvents OPT_ShowPipes_ExpandAll As RadioButton
     Public WithEvents OPT_ShowPipes_ExpandSelected As RadioButton
-    Friend WithEvents GRD_ShowJcts As DradaVan
-    Friend WithEvents GRD_ShowPipes As DradaVan
+    Friend WithEvents GRD_ShowJcts As RENVEVIAGrid
+    Friend WithEvents GRD_ShowPipes As RENVEVIAGrid
     Friend WithEvents IMGs_Tree As ImageList
     Public WithEvents CMB_JunctionTypes As RENVEVIAComboBox
     Public WithEvents LBL_NumSelectedGeneral As Label

@@ -471,7 +471,7 @@ Partial Public Class ScenarioCompareSelect_UC
     ''' Rows is set to 0 so the first header section becomes row 0. Column 0 is the outline column
     ''' that lets sections collapse.
     ''' </summary>
-    Private Sub Initialize_GRD(ByVal GRD As DradaVan)
+    Private Sub Initialize_GRD(ByVal GRD As RENVEVIAGrid)
         With GRD
             .Clear()
             .FixedCols = 0

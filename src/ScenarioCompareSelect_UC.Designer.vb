@@ -29,11 +29,11 @@ Partial Class ScenarioCompareSelect_UC
         Me.BTN_NoJctParams = New System.Windows.Forms.Button
         Me.BTN_AllJctParams = New System.Windows.Forms.Button
         Me.BTN_InvertJctParams = New System.Windows.Forms.Button
-        Me.GRD_MDJcts = New DradaVan
+        Me.GRD_MDJcts = New RENVEVIAGrid
         Me.BTN_NoPipeParams = New System.Windows.Forms.Button
         Me.BTN_AllPipeParams = New System.Windows.Forms.Button
         Me.BTN_InvertPipeParams = New System.Windows.Forms.Button
-        Me.GRD_MDPipes = New DradaVan
+        Me.GRD_MDPipes = New RENVEVIAGrid
         Me.AccordionContentContainer3 = New DevExpress.XtraBars.Navigation.AccordionContentContainer
         Me.LBL_JctCount = New System.Windows.Forms.Label
         Me.LBL_PipeCount = New System.Windows.Forms.Label
@@ -48,12 +48,12 @@ Partial Class ScenarioCompareSelect_UC
         Me.BTN_SelectJcts_Workspace = New System.Windows.Forms.Button
         Me.BTN_SelectPipes_Workspace = New System.Windows.Forms.Button
         Me.BTN_SelectJcts_Invert = New System.Windows.Forms.Button
-        Me.GRD_ShowJcts = New DradaVan
+        Me.GRD_ShowJcts = New RENVEVIAGrid
         Me.BTN_SelectSpecialJcts = New System.Windows.Forms.Button
         Me.BTN_SelectPipes_Invert = New System.Windows.Forms.Button
         Me.BTN_SelectJcts_All = New System.Windows.Forms.Button
         Me.BTN_SelectJcts_None = New System.Windows.Forms.Button
-        Me.GRD_ShowPipes = New DradaVan
+        Me.GRD_ShowPipes = New RENVEVIAGrid
         Me.BTN_SelectSpecialPipes = New System.Windows.Forms.Button
         Me.BTN_SelectPipes_All = New System.Windows.Forms.Button
         Me.BTN_SelectPipes_None = New System.Windows.Forms.Button
@@ -66,7 +66,7 @@ Partial Class ScenarioCompareSelect_UC
         Me.BTN_SelectNone_General = New System.Windows.Forms.Button
         Me.BTN_SelectAll_General = New System.Windows.Forms.Button
         Me.BTN_SelectInvert_General = New System.Windows.Forms.Button
-        Me.GRD_General = New DradaVan
+        Me.GRD_General = New RENVEVIAGrid
         Me.ACC_PipeJctProps = New DevExpress.XtraBars.Navigation.AccordionControlElement
         Me.ACC_GenProps = New DevExpress.XtraBars.Navigation.AccordionControlElement
         Me.ACC_PipesJctsToShow = New DevExpress.XtraBars.Navigation.AccordionControlElement

@@ -45,7 +45,7 @@ Partial Class ScenarioCompareView_UC
         Me.TT_Info = New System.Windows.Forms.ToolTip(Me.components)
         Me.MNU_ViewOptions = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ViewDetailsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GRD_AncestralData = New CodeBase.DradaVan()
+        Me.GRD_AncestralData = New CodeBase.RENVEVIAGrid()
         Me.Panel1.SuspendLayout()
         Me.PNL_ShowWhenNoDiff.SuspendLayout()
         CType(Me.TOG_ShowObject.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -307,7 +307,7 @@ Partial Class ScenarioCompareView_UC
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents GRD_AncestralData As CodeBase.DradaVan
+    Friend WithEvents GRD_AncestralData As CodeBase.RENVEVIAGrid
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel

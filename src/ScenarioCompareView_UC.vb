@@ -187,7 +187,7 @@ Public Class ScenarioCompareView_UC
             .MergeRow(0) = True
             .MergeCol(0) = True
             .MergeCol(1) = True
-            .InitDradaVan(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
 
         End With
     End Sub

@@ -45,7 +45,7 @@ Partial Friend Class Screen_Form
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -68,11 +68,11 @@ Partial Friend Class Screen_Form
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
 
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As UnitComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As UnitComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents OPT_ScreenType_User As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ScreenType_Standard As System.Windows.Forms.RadioButton
@@ -84,7 +84,7 @@ Partial Friend Class Screen_Form
     Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
     Public WithEvents TXT_R_D As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowAreaUnits As SelteVel
+    Public WithEvents CMB_FlowAreaUnits As UnitComboBox
     Public WithEvents TXT_FlowArea As System.Windows.Forms.TextBox
     Public WithEvents LBL_R_D As System.Windows.Forms.Label
     Public WithEvents LBL_FlowArea As System.Windows.Forms.Label

@@ -217,7 +217,7 @@ Partial Friend Class Screen_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -229,13 +229,13 @@ Partial Friend Class Screen_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -379,7 +379,7 @@ Partial Friend Class Screen_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -482,11 +482,11 @@ Partial Friend Class Screen_Form
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits As SelteVel Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits As UnitComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return CMB_MultiplierDiameterUnits
         End Get
-        Set(Value As SelteVel)
+        Set(Value As UnitComboBox)
             CMB_MultiplierDiameterUnits = Value
         End Set
     End Property

@@ -4,7 +4,7 @@ Partial Class Screen_Form
     Public WithEvents LBL_AreaRatioUpstreamHeader As System.Windows.Forms.Label
     Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label
     Public WithEvents FRM_ScreenDimensions As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_MultiplierDiameterUnits As SelteVel
+    Public WithEvents CMB_MultiplierDiameterUnits As UnitComboBox
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
@@ -27,10 +27,10 @@ Partial Class Screen_Form
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label

@@ -21,7 +21,7 @@ Partial Class SelectSpecial_Form
 	Public WithEvents TXT_From As System.Windows.Forms.TextBox
 	Public WithEvents BTN_Deselect_Pipes As System.Windows.Forms.Button
 	Public WithEvents BTN_Select_Pipes As System.Windows.Forms.Button
-    Public WithEvents CMB_Units As SelteVel
+    Public WithEvents CMB_Units As UnitComboBox
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
 	Public WithEvents OPT_DisplayPipes_All As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_DisplayPipes_Selected As System.Windows.Forms.RadioButton
@@ -90,7 +90,7 @@ Partial Class SelectSpecial_Form
         Me.LBL_PipeColor = New System.Windows.Forms.Label
         Me.CMB_SelectionType = New RENVEVIAComboBox
         Me.CMB_SubSelectionType = New RENVEVIAComboBox
-        Me.CMB_Units = New SelteVel
+        Me.CMB_Units = New UnitComboBox
         Me.TXT_NoteSearch = New System.Windows.Forms.TextBox
         Me.LBL_NoteSearch = New System.Windows.Forms.Label
         Me.FRA_ShowPipes.SuspendLayout()

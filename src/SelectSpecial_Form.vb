@@ -204,7 +204,7 @@ Friend Class SelectSpecial_Form
     ''' </summary>
     Private Sub SetRangeFieldsEnabled(ByRef Status As Boolean, Optional ByRef ShowUnits As Boolean = True)
         Dim TXTFrom As System.Windows.Forms.TextBox
-        Dim CMBUnit As SelteVel
+        Dim CMBUnit As UnitComboBox
 
         LBL_Range.Text = "Range"
         CMBUnit = CMB_Units

@@ -153,7 +153,7 @@ Partial Friend Class Separator_Form
     End Property
 
 
-    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -167,14 +167,14 @@ Partial Friend Class Separator_Form
     End Property
 
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -327,9 +327,9 @@ Partial Friend Class Separator_Form
             Return New TextBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            Return New SelteVel
+            Return New UnitComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_BaseArea() As TextBox Implements iCommonJunctionForm.cTXT_BaseArea

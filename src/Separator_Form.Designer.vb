@@ -11,7 +11,7 @@ Partial Class Separator_Form
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents GRD_Species As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TXT_FlowCheck As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowrateUnits As SelteVel
+    Public WithEvents CMB_FlowrateUnits As UnitComboBox
     Public WithEvents CMB_SeparatorPipe As RENVEVIAComboBox
     Public WithEvents OPT_SeparatorType_3PipeInternal As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SeparatorType_2PipeExternal As System.Windows.Forms.RadioButton
@@ -22,8 +22,8 @@ Partial Class Separator_Form
     Public WithEvents OPT_SpecialCondition_NoSeparation As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label

@@ -46,7 +46,7 @@ Partial Friend Class Separator_Form
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
     Friend WithEvents LBL_NoFluids As System.Windows.Forms.Label

@@ -39,7 +39,7 @@ Partial Class SizingCandidateSets_UC
         Me.mEditSetApp = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.PNL_AssignSets = New CodeBase.AFTPanelXpand()
         Me.PNL_DRAssignControls = New System.Windows.Forms.Panel()
-        Me.GRD_SetApplication = New CodeBase.DradaVan()
+        Me.GRD_SetApplication = New CodeBase.RENVEVIAGrid()
         Me.FRM_ButtonHolder = New CodeBase.AFTPanel()
         Me.BTN_AssignSet = New DevExpress.XtraEditors.DropDownButton()
         Me.FRM_AssignSet_Buttons = New System.Windows.Forms.Panel()
@@ -54,7 +54,7 @@ Partial Class SizingCandidateSets_UC
         Me.OPT_SetApplication_CollapseAll = New System.Windows.Forms.RadioButton()
         Me.PNL_DefineSets = New CodeBase.AFTPanelXpand()
         Me.PNL_DRDefineControls = New System.Windows.Forms.Panel()
-        Me.GRD_CandidateSets = New CodeBase.DradaVan()
+        Me.GRD_CandidateSets = New CodeBase.RENVEVIAGrid()
         Me.FRM_DefineSets_ButtonsBottom = New System.Windows.Forms.Panel()
         Me.OPT_CandidateSets_All = New System.Windows.Forms.RadioButton()
         Me.OPT_CandidateSets_CollapseAll = New System.Windows.Forms.RadioButton()
@@ -758,7 +758,7 @@ Partial Class SizingCandidateSets_UC
     Friend WithEvents PNL_CandidateSets As System.Windows.Forms.Panel
     Friend WithEvents PNL_AssignSets As CodeBase.AFTPanelXpand
     Friend WithEvents PNL_DRAssignControls As System.Windows.Forms.Panel
-    Public WithEvents GRD_SetApplication As CodeBase.DradaVan
+    Public WithEvents GRD_SetApplication As CodeBase.RENVEVIAGrid
     Friend WithEvents SPL_CandidateSets As System.Windows.Forms.Splitter
     Friend WithEvents PNL_DefineSets As CodeBase.AFTPanelXpand
     Friend WithEvents PNL_DRDefineControls As System.Windows.Forms.Panel
@@ -769,7 +769,7 @@ Partial Class SizingCandidateSets_UC
     Public WithEvents BTN_DeleteSet As System.Windows.Forms.Button
     Public WithEvents BTN_EditSet As System.Windows.Forms.Button
     Public WithEvents BTN_LoadSets As System.Windows.Forms.Button
-    Public WithEvents GRD_CandidateSets As CodeBase.DradaVan
+    Public WithEvents GRD_CandidateSets As CodeBase.RENVEVIAGrid
     Friend WithEvents FRM_AssignSet_Buttons As System.Windows.Forms.Panel
     Public WithEvents OPT_SetApplication_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SetApplication_CollapseAll As System.Windows.Forms.RadioButton

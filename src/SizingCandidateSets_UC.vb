@@ -562,7 +562,7 @@ Friend Class SizingCandidateSets_UC
 
         ' Setup Application List
         With GRD_SetApplication
-            .InitDradaVan(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
             .Visible = False
             .FixedCols = 1
             .FixedRows = 1

@@ -150,7 +150,7 @@ Partial Friend Class SizingCostAssignments_UC
 			Dim NoCGFillOffset As Integer = - 1
 			
 			' Called after the row and column counts are set, and before the per-column alignment.
-			.InitDradaVan((Me.Name), True)
+			.InitRENVEVIAGrid((Me.Name), True)
 			
 			'** Set the alignment for the entire column.
 			Dim ColCount As Integer

@@ -19,7 +19,7 @@ Partial Friend Class SizingCostAssignments_UC
         Dim NumMaxCostPumpInstallGrp As Integer 'NumMaxCostPumpInstallGrp
         Dim NumMaxCostPumpMaintGrp As Integer 'NumMaxCostPumpMaintGrp
         Dim grouptype As Group_Cls.grouptypeEnum
-        Dim GridPtr As DradaVan
+        Dim GridPtr As RENVEVIAGrid
 
         GridPtr = GRD_SizeCostAssignments
         GRD_SizeCostAssignments.BringToFront()

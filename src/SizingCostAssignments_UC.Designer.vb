@@ -70,7 +70,7 @@ Partial Class SizingCostAssignments_UC
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
         Me.TIM_ShowLock = New System.Windows.Forms.Timer(Me.components)
         Me.TT_DisableInfo = New System.Windows.Forms.ToolTip(Me.components)
-        Me.GRD_SizeCostAssignments = New CodeBase.DradaVan()
+        Me.GRD_SizeCostAssignments = New CodeBase.RENVEVIAGrid()
         Me.Panel1 = New CodeBase.AFTPanel()
         Me.FRM_CostAssignmentButtons = New CodeBase.AFTPanel()
         Me.FRM_ButtonHolder = New CodeBase.AFTPanel()

@@ -25,7 +25,7 @@ Partial Friend Class SizingCostDatabase_UC
         'appropriate cells, and reflects the unit change in all objects
         'of the selected type (selectedtab)
 
-        Dim dbGrid As DradaVan = GRD_DBModify
+        Dim dbGrid As RENVEVIAGrid = GRD_DBModify
         Dim currRange As C1.Win.C1FlexGrid.CellRange
         ' Zero means no parent row has been seen yet. The loop starts at row 3, so 0 is never a
         ' real parent row.

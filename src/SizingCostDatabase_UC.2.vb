@@ -14,8 +14,8 @@ Partial Friend Class SizingCostDatabase_UC
     Inherits System.Windows.Forms.UserControl
 
     Public WithEvents TBS_DatabaseObjectType As TabControl
-    Public WithEvents GRD_DBAssignments As DradaVan
-    Public WithEvents GRD_DBModify As DradaVan
+    Public WithEvents GRD_DBAssignments As RENVEVIAGrid
+    Public WithEvents GRD_DBModify As RENVEVIAGrid
     Public WithEvents OPT_SetDBModify_All As RadioButton
     Public WithEvents OPT_SetDBModify_CollapseAll As RadioButton
     Friend WithEvents AftPanel1 As AFTPanel

@@ -382,7 +382,7 @@ Partial Friend Class SizingCostDatabase_UC
             .FixedRows = 2
             .Rows = 2
             .FixedCols = 1
-            .InitDradaVan(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
             .AllowDragging = C1.Win.C1FlexGrid.AllowDraggingEnum.None
             .MergeCells = C1.Win.C1FlexGrid.Classic.MergeSettings.flexMergeFixedOnly
             CType(GRD_DBAssignments, C1.Win.C1FlexGrid.C1FlexGridBase).HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never

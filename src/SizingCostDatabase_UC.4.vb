@@ -53,7 +53,7 @@ Partial Friend Class SizingCostDatabase_UC
             .Rows = 3
             .FixedRows = 2
             .FixedCols = 1
-            .InitDradaVan(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
 
             Select Case objectType
                 Case dbObjectTypeEnum.dbPipes

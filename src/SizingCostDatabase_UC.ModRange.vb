@@ -22,7 +22,7 @@ Partial Friend Class SizingCostDatabase_UC
     ''' delegate takes only the row.
     ''' </summary>
     Friend Class StateParams
-        Friend Property grid As DradaVan
+        Friend Property grid As RENVEVIAGrid
         Friend Property StateStorage As GetModRangeParams
 
         ''' <summary>

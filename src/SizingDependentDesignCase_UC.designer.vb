@@ -37,7 +37,7 @@ Partial Class SizingDependentDesignCase_UC
         Me.pnlHeader = New CodeBase.AFTPanel()
         Me.LBL_SizeCostAssignment = New System.Windows.Forms.Label()
         Me.PNL_Grid = New System.Windows.Forms.Panel()
-        Me.GRD_DepDesignCases = New CodeBase.DradaVan()
+        Me.GRD_DepDesignCases = New CodeBase.RENVEVIAGrid()
         Me.PNL_ObjTabs.SuspendLayout()
         Me.TBS_SizeCostAssignmentsType.SuspendLayout()
         Me.Panel1.SuspendLayout()
@@ -257,7 +257,7 @@ Partial Class SizingDependentDesignCase_UC
     Friend WithEvents TAB_GeneralJunctions As System.Windows.Forms.TabPage
     Friend WithEvents pnlHeader As CodeBase.AFTPanel
     Friend WithEvents LBL_SizeCostAssignment As System.Windows.Forms.Label
-    Friend WithEvents GRD_DepDesignCases As CodeBase.DradaVan
+    Friend WithEvents GRD_DepDesignCases As CodeBase.RENVEVIAGrid
     Friend WithEvents Panel1 As Panel
     Friend WithEvents PNL_Top As Panel
     Friend WithEvents LBL_Info As Label

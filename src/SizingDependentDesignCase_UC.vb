@@ -328,7 +328,7 @@ Friend Class SizingDependentDesignCase_UC
                     .Cols = grdColPipeEnum.grdColMax + 1
                     .FixedCols = grdColPipeEnum.grdColFixed
 
-                    Call .InitDradaVan(Me.Name, True)
+                    Call .InitRENVEVIAGrid(Me.Name, True)
 
                     .set_TextMatrix(0, grdColPipeEnum.grdColObject, "Pipes")
                     .set_TextMatrix(0, grdColPipeEnum.grdColIsDDCPipe, "DDC Pipe?")
@@ -394,7 +394,7 @@ Friend Class SizingDependentDesignCase_UC
                     If Optimization_Mod.OptimizationData.ObjectiveCategory = Optimization_Mod.optobjCategoryEnum.optobjCatEngineering Then
                         .Cols = grdColPmpCVEnum.grdColMax + 1
                         .FixedCols = grdColPmpCVEnum.grdColFixed
-                        Call .InitDradaVan(Me.Name, True)
+                        Call .InitRENVEVIAGrid(Me.Name, True)
 
                         .set_TextMatrix(0, grdColPmpCVEnum.grdColObject, If(SelectedTab = selectedTabEnum.tabPumps, "Comp./Fans", "Control Valves"))
                         .set_TextMatrix(0, grdColPmpCVEnum.grdColIsDDCObj, "DDC " & If(SelectedTab = selectedTabEnum.tabPumps, "Comp./Fan", "CV") & "?")
@@ -448,7 +448,7 @@ Friend Class SizingDependentDesignCase_UC
                         .Cols = grdColPmpCVNonEngEnum.grdColMax + 1
                         .FixedCols = grdColPmpCVNonEngEnum.grdColFixed
 
-                        Call .InitDradaVan(Me.Name, True)
+                        Call .InitRENVEVIAGrid(Me.Name, True)
 
                         ' These headers use grdColPmpCVEnum constants. That works only because
                         ' Object and IsDDCObj are columns 0 and 1 in both enums.
@@ -506,7 +506,7 @@ Friend Class SizingDependentDesignCase_UC
                     If Optimization_Mod.OptimizationData.ObjectiveCategory = Optimization_Mod.optobjCategoryEnum.optobjCatEngineering Then
                         .Cols = grdcolJctEnum.grdColMax + 1
                         .FixedCols = grdcolJctEnum.grdColFixed
-                        Call .InitDradaVan(Me.Name, True)
+                        Call .InitRENVEVIAGrid(Me.Name, True)
 
                         .set_TextMatrix(0, grdcolJctEnum.grdColObject, "Junctions")
                         .set_TextMatrix(0, grdcolJctEnum.grdColJctType, "Junction Type")
@@ -560,7 +560,7 @@ Friend Class SizingDependentDesignCase_UC
                     Else
                         .Cols = grdColJctNonEngEnum.grdColMax + 1
                         .FixedCols = grdColJctNonEngEnum.grdColFixed
-                        Call .InitDradaVan(Me.Name, True)
+                        Call .InitRENVEVIAGrid(Me.Name, True)
 
                         .set_TextMatrix(0, grdColJctNonEngEnum.grdColObject, "Junctions")
                         .set_TextMatrix(0, grdColJctNonEngEnum.grdColJctType, "Junction Type")

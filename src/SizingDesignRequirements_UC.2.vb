@@ -15,12 +15,12 @@ Partial Class SizingDesignRequirements_UC
     ''' new control to one of these fields moves those handlers to the new control.
     ''' </summary>
     Public WithEvents TBS_DesignRequirementType As TabControl
-    Public WithEvents GRD_DesignReqApplication As DradaVan
+    Public WithEvents GRD_DesignReqApplication As RENVEVIAGrid
     Public WithEvents BTN_DuplicateDR As Button
     Public WithEvents BTN_DeleteAllDR As Button
     Public WithEvents BTN_DeleteDR As Button
     Public WithEvents BTN_NewDR As Button
-    Public WithEvents GRD_DesignRequirements As DradaVan
+    Public WithEvents GRD_DesignRequirements As RENVEVIAGrid
     Public WithEvents BTN_RenameDR As Button
     Public WithEvents OPT_DisplayDRApplication_All As RadioButton
     Public WithEvents OPT_DisplayDRApplication_Selected As RadioButton

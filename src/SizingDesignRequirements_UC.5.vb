@@ -63,7 +63,7 @@ Partial Friend Class SizingDesignRequirements_UC
         Dim JctIndices() As Integer
         Dim DDCRowIndex As Integer
         Dim PipeTableFlag As Boolean
-        Dim AFT_Grid As DradaVan
+        Dim AFT_Grid As RENVEVIAGrid
         Dim FirstRow As Integer
         Dim LastRow As Integer
         Dim NotAddedIndex As Integer
@@ -79,9 +79,9 @@ Partial Friend Class SizingDesignRequirements_UC
         Dim TagArray(MaxPipeIndex) As Integer
         Dim IndexArray(MaxPipeIndex) As Integer
         Dim CollapseText As String
-        Dim Pump_DradaVan As DradaVan
-        Dim JctInGroup_DradaVan As DradaVan
-        Dim CV_DradaVan As DradaVan
+        Dim Pump_RENVEVIAGrid As RENVEVIAGrid
+        Dim JctInGroup_RENVEVIAGrid As RENVEVIAGrid
+        Dim CV_RENVEVIAGrid As RENVEVIAGrid
 
 
         Select Case LocalObjectType
@@ -130,7 +130,7 @@ Partial Friend Class SizingDesignRequirements_UC
                 AFT_Grid.AllowDragging = AllowDraggingEnum.None
                 AFT_Grid.MergeCells = MergeSettings.flexMergeFree
                 AFT_Grid.AllowSorting = AllowSortingEnum.None
-                AFT_Grid.InitDradaVan(Me.Name, True)
+                AFT_Grid.InitRENVEVIAGrid(Me.Name, True)
 
                 'Initiate the Grid as Objects
                 FirstRow = 1
@@ -474,21 +474,21 @@ Partial Friend Class SizingDesignRequirements_UC
 
             Case constraintTypeEnum.constraintPumps
 
-                Pump_DradaVan = GRD_DesignReqApplication
+                Pump_RENVEVIAGrid = GRD_DesignReqApplication
 
-                Pump_DradaVan.Visible = False
+                Pump_RENVEVIAGrid.Visible = False
 
-                Pump_DradaVan.Clear()
-                Pump_DradaVan.FixedCols = 0
-                Pump_DradaVan.FixedRows = 1
+                Pump_RENVEVIAGrid.Clear()
+                Pump_RENVEVIAGrid.FixedCols = 0
+                Pump_RENVEVIAGrid.FixedRows = 1
 
-                Pump_DradaVan.Cols = 1
-                Pump_DradaVan.Rows = 1
+                Pump_RENVEVIAGrid.Cols = 1
+                Pump_RENVEVIAGrid.Rows = 1
 
-                Pump_DradaVan.AllowDragging = AllowDraggingEnum.None
-                Pump_DradaVan.MergeCells = MergeSettings.flexMergeFree
-                Pump_DradaVan.AllowSorting = AllowSortingEnum.None
-                Pump_DradaVan.InitDradaVan(Me.Name, True)
+                Pump_RENVEVIAGrid.AllowDragging = AllowDraggingEnum.None
+                Pump_RENVEVIAGrid.MergeCells = MergeSettings.flexMergeFree
+                Pump_RENVEVIAGrid.AllowSorting = AllowSortingEnum.None
+                Pump_RENVEVIAGrid.InitRENVEVIAGrid(Me.Name, True)
 
                 'Initiate the Grid as Objects
                 FirstRow = 1
@@ -504,9 +504,9 @@ Partial Friend Class SizingDesignRequirements_UC
                 DDCRowIndex = 0
 
                 'clear out the "-1" column
-                Pump_DradaVan.Cols = PumpConstraints.NumConstraintSets + 1
+                Pump_RENVEVIAGrid.Cols = PumpConstraints.NumConstraintSets + 1
 
-                Pump_DradaVan.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, Pump_DradaVan.Cols - 1) = True
+                Pump_RENVEVIAGrid.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, Pump_RENVEVIAGrid.Cols - 1) = True
                 IsFirstRow = True
 
                 ' Junctions are used in the order FillJctArray returns them; this branch does no
@@ -514,8 +514,8 @@ Partial Friend Class SizingDesignRequirements_UC
                 For i = FirstRow To LastRow
                     Count = JctIndices(i)
 
-                    Pump_DradaVan.AddItem("")
-                    Pump_DradaVan.InitCellDataStructForRow(Pump_DradaVan.Rows - 1)
+                    Pump_RENVEVIAGrid.AddItem("")
+                    Pump_RENVEVIAGrid.InitCellDataStructForRow(Pump_RENVEVIAGrid.Rows - 1)
 
                     'Load the Jct Number for the row
                     DDCRowIndex = DDCRowIndex + 1
@@ -526,83 +526,83 @@ Partial Friend Class SizingDesignRequirements_UC
                     If JctObj(Count).SpecificJunctionType.optimizeflag = optlevelEnum.optlevelDependentDesignCase And IsFirstRow Then
                         IsFirstRow = False
 
-                        Pump_DradaVan.MergeRow(DDCRowIndex) = True
+                        Pump_RENVEVIAGrid.MergeRow(DDCRowIndex) = True
 
-                        Pump_DradaVan.TextMatrix(DDCRowIndex, 0) = "  *Dependent Design Case"
+                        Pump_RENVEVIAGrid.TextMatrix(DDCRowIndex, 0) = "  *Dependent Design Case"
 
                         Dim cr As C1.Win.C1FlexGrid.CellRange = New C1.Win.C1FlexGrid.CellRange()
 
                         ' With no pump constraint sets Cols is 1, and there are no cells beyond
                         ' column 0 to blank.
-                        If Pump_DradaVan.Cols > 1 Then
-                            cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, Pump_DradaVan.Cols - 1)
+                        If Pump_RENVEVIAGrid.Cols > 1 Then
+                            cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, Pump_RENVEVIAGrid.Cols - 1)
 
                             'clear the text in this row
                             cr.Data = ""
 
                         End If
 
-                        CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorNotInGroup))), DDCRowIndex, 0, DDCRowIndex, Pump_DradaVan.Cols - 1)
+                        CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorNotInGroup))), DDCRowIndex, 0, DDCRowIndex, Pump_RENVEVIAGrid.Cols - 1)
                         CommonControls.SetGridCellDataString(GRD_DesignReqApplication, "DDC", DDCRowIndex, 0)
-                        Pump_DradaVan.RowData(DDCRowIndex) = 0
-                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, Pump_DradaVan.Rows - 1, 0)
+                        Pump_RENVEVIAGrid.RowData(DDCRowIndex) = 0
+                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, Pump_RENVEVIAGrid.Rows - 1, 0)
                         CommonControls.SetGridCellItalic(GRD_DesignReqApplication, True, DDCRowIndex, 0)
 
-                        Pump_DradaVan.AddItem("")
-                        Pump_DradaVan.InitCellDataStructForRow(Pump_DradaVan.Rows - 1)
+                        Pump_RENVEVIAGrid.AddItem("")
+                        Pump_RENVEVIAGrid.InitCellDataStructForRow(Pump_RENVEVIAGrid.Rows - 1)
                         DDCRowIndex += 1
-                        Pump_DradaVan.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
-                        Pump_DradaVan.RowData(DDCRowIndex) = Count
-                        Pump_DradaVan.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, Pump_DradaVan.Cols - 1) = True
+                        Pump_RENVEVIAGrid.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
+                        Pump_RENVEVIAGrid.RowData(DDCRowIndex) = Count
+                        Pump_RENVEVIAGrid.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, Pump_RENVEVIAGrid.Cols - 1) = True
 
                         ' Column 0 of each pump row gets the Control background colour.
                         CommonControls.SetGridCellColor(GRD_DesignReqApplication, SystemColors.Control, DDCRowIndex, 0)
 
-                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, Pump_DradaVan.Rows - 1, 0)
+                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, Pump_RENVEVIAGrid.Rows - 1, 0)
 
                     Else
-                        Pump_DradaVan.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
-                        Pump_DradaVan.RowData(DDCRowIndex) = Count
-                        Pump_DradaVan.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, Pump_DradaVan.Cols - 1) = True
+                        Pump_RENVEVIAGrid.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
+                        Pump_RENVEVIAGrid.RowData(DDCRowIndex) = Count
+                        Pump_RENVEVIAGrid.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, Pump_RENVEVIAGrid.Cols - 1) = True
 
                         CommonControls.SetGridCellColor(GRD_DesignReqApplication, SystemColors.Control, DDCRowIndex, 0)
 
-                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, Pump_DradaVan.Rows - 1, 0)
+                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, Pump_RENVEVIAGrid.Rows - 1, 0)
 
                     End If
 
                 Next i
-                For i = 0 To Pump_DradaVan.Cols - 1
-                    Pump_DradaVan.FixedAlignment(i) = AlignmentSettings.flexAlignCenterCenter
-                    Pump_DradaVan.ColAlignment(i) = AlignmentSettings.flexAlignLeftBottom
+                For i = 0 To Pump_RENVEVIAGrid.Cols - 1
+                    Pump_RENVEVIAGrid.FixedAlignment(i) = AlignmentSettings.flexAlignCenterCenter
+                    Pump_RENVEVIAGrid.ColAlignment(i) = AlignmentSettings.flexAlignLeftBottom
 
                 Next i
 
                 CommonControls.SizeGridGeneric(GRD_DesignReqApplication, 10, 0, False, False)
 
-                Pump_DradaVan.Visible = True
-                Pump_DradaVan = Nothing
+                Pump_RENVEVIAGrid.Visible = True
+                Pump_RENVEVIAGrid = Nothing
 
 
             Case constraintTypeEnum.constraintCVs
 
-                CV_DradaVan = GRD_DesignReqApplication
+                CV_RENVEVIAGrid = GRD_DesignReqApplication
 
-                CV_DradaVan.Visible = False
+                CV_RENVEVIAGrid.Visible = False
 
-                CV_DradaVan.FixedCols = 0
+                CV_RENVEVIAGrid.FixedCols = 0
 
-                CV_DradaVan.MergeCells = MergeSettings.flexMergeFree
+                CV_RENVEVIAGrid.MergeCells = MergeSettings.flexMergeFree
 
-                CV_DradaVan.FixedRows = 1
+                CV_RENVEVIAGrid.FixedRows = 1
 
-                CV_DradaVan.Clear()
-                CV_DradaVan.Cols = 1
-                CV_DradaVan.Rows = 1
+                CV_RENVEVIAGrid.Clear()
+                CV_RENVEVIAGrid.Cols = 1
+                CV_RENVEVIAGrid.Rows = 1
 
-                CV_DradaVan.AllowDragging = AllowDraggingEnum.None
+                CV_RENVEVIAGrid.AllowDragging = AllowDraggingEnum.None
 
-                CV_DradaVan.InitDradaVan(Me.Name, True)
+                CV_RENVEVIAGrid.InitRENVEVIAGrid(Me.Name, True)
 
                 'Initiate the Grid as Objects
                 FirstRow = 1
@@ -617,15 +617,15 @@ Partial Friend Class SizingDesignRequirements_UC
                 DDCRowIndex = 0
 
                 'clear out the "-1" column
-                CV_DradaVan.Cols = CVConstraints.NumConstraintSets + 1
+                CV_RENVEVIAGrid.Cols = CVConstraints.NumConstraintSets + 1
 
-                CV_DradaVan.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, CV_DradaVan.Cols - 1) = True
+                CV_RENVEVIAGrid.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, CV_RENVEVIAGrid.Cols - 1) = True
                 IsFirstRow = True
                 For i = FirstRow To LastRow
                     Count = JctIndices(i)
 
-                    CV_DradaVan.AddItem("")
-                    CV_DradaVan.InitCellDataStructForRow(CV_DradaVan.Rows - 1)
+                    CV_RENVEVIAGrid.AddItem("")
+                    CV_RENVEVIAGrid.InitCellDataStructForRow(CV_RENVEVIAGrid.Rows - 1)
 
                     'Load the Jct Number for the row
                     DDCRowIndex = DDCRowIndex + 1
@@ -635,80 +635,80 @@ Partial Friend Class SizingDesignRequirements_UC
                     If JctObj(Count).SpecificJunctionType.optimizeflag = optlevelEnum.optlevelDependentDesignCase And IsFirstRow Then
                         IsFirstRow = False
 
-                        CV_DradaVan.MergeRow(DDCRowIndex) = True
+                        CV_RENVEVIAGrid.MergeRow(DDCRowIndex) = True
 
-                        CV_DradaVan.TextMatrix(DDCRowIndex, 0) = "  *Dependent Design Case"
+                        CV_RENVEVIAGrid.TextMatrix(DDCRowIndex, 0) = "  *Dependent Design Case"
 
                         Dim cr As C1.Win.C1FlexGrid.CellRange = New C1.Win.C1FlexGrid.CellRange()
 
-                        If CV_DradaVan.Cols > 1 Then
-                            cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, CV_DradaVan.Cols - 1)
+                        If CV_RENVEVIAGrid.Cols > 1 Then
+                            cr = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 1, DDCRowIndex, CV_RENVEVIAGrid.Cols - 1)
 
                             'clear the text in this row
                             cr.Data = ""
                         End If
 
-                        CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorNotInGroup))), DDCRowIndex, 0, DDCRowIndex, CV_DradaVan.Cols - 1)
+                        CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorNotInGroup))), DDCRowIndex, 0, DDCRowIndex, CV_RENVEVIAGrid.Cols - 1)
                         CommonControls.SetGridCellDataString(GRD_DesignReqApplication, "DDC", DDCRowIndex, 0)
-                        CV_DradaVan.RowData(DDCRowIndex) = 0
-                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, CV_DradaVan.Rows - 1, 0)
+                        CV_RENVEVIAGrid.RowData(DDCRowIndex) = 0
+                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, CV_RENVEVIAGrid.Rows - 1, 0)
                         CommonControls.SetGridCellItalic(GRD_DesignReqApplication, True, DDCRowIndex, 0)
 
-                        CV_DradaVan.AddItem("")
-                        CV_DradaVan.InitCellDataStructForRow(CV_DradaVan.Rows - 1)
+                        CV_RENVEVIAGrid.AddItem("")
+                        CV_RENVEVIAGrid.InitCellDataStructForRow(CV_RENVEVIAGrid.Rows - 1)
 
                         DDCRowIndex = DDCRowIndex + 1
 
-                        CV_DradaVan.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
-                        CV_DradaVan.RowData(DDCRowIndex) = Count
-                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, CV_DradaVan.Rows - 1, 0)
+                        CV_RENVEVIAGrid.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
+                        CV_RENVEVIAGrid.RowData(DDCRowIndex) = Count
+                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, CV_RENVEVIAGrid.Rows - 1, 0)
                         CommonControls.SetGridCellColor(GRD_DesignReqApplication, SystemColors.Control, DDCRowIndex, 0)
 
                     Else
-                        CV_DradaVan.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
-                        CV_DradaVan.RowData(DDCRowIndex) = Count
-                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, CV_DradaVan.Rows - 1, 0)
+                        CV_RENVEVIAGrid.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
+                        CV_RENVEVIAGrid.RowData(DDCRowIndex) = Count
+                        CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, CV_RENVEVIAGrid.Rows - 1, 0)
                         CommonControls.SetGridCellColor(GRD_DesignReqApplication, SystemColors.Control, DDCRowIndex, 0)
 
                     End If
                 Next i
 
-                For i = 0 To CV_DradaVan.Cols - 1
-                    CV_DradaVan.FixedAlignment(i) = AlignmentSettings.flexAlignCenterCenter
-                    CV_DradaVan.ColAlignment(i) = AlignmentSettings.flexAlignLeftBottom
+                For i = 0 To CV_RENVEVIAGrid.Cols - 1
+                    CV_RENVEVIAGrid.FixedAlignment(i) = AlignmentSettings.flexAlignCenterCenter
+                    CV_RENVEVIAGrid.ColAlignment(i) = AlignmentSettings.flexAlignLeftBottom
 
                 Next i
 
                 CommonControls.SizeGridGeneric(GRD_DesignReqApplication, 10, 0, False, False)
 
 
-                CV_DradaVan.Visible = True
+                CV_RENVEVIAGrid.Visible = True
 
-                CV_DradaVan = Nothing
+                CV_RENVEVIAGrid = Nothing
 
             Case constraintTypeEnum.constraintJcts
 
-                JctInGroup_DradaVan = GRD_DesignReqApplication
+                JctInGroup_RENVEVIAGrid = GRD_DesignReqApplication
 
-                JctInGroup_DradaVan.Visible = False
+                JctInGroup_RENVEVIAGrid.Visible = False
 
-                JctInGroup_DradaVan.FixedCols = 0
+                JctInGroup_RENVEVIAGrid.FixedCols = 0
 
-                JctInGroup_DradaVan.MergeCells = MergeSettings.flexMergeFree
+                JctInGroup_RENVEVIAGrid.MergeCells = MergeSettings.flexMergeFree
 
-                JctInGroup_DradaVan.FixedRows = 1
+                JctInGroup_RENVEVIAGrid.FixedRows = 1
 
-                JctInGroup_DradaVan.Clear()
+                JctInGroup_RENVEVIAGrid.Clear()
 
                 ' Column 1 holds the junction type text, so constraint columns start at 2. This is
                 ' why Cols is later set to NumConstraintSets + 2 and checkboxes start at column 2.
-                JctInGroup_DradaVan.Cols = 2
+                JctInGroup_RENVEVIAGrid.Cols = 2
 
-                JctInGroup_DradaVan.Rows = 1
+                JctInGroup_RENVEVIAGrid.Rows = 1
 
-                JctInGroup_DradaVan.AllowDragging = AllowDraggingEnum.None
+                JctInGroup_RENVEVIAGrid.AllowDragging = AllowDraggingEnum.None
 
-                JctInGroup_DradaVan.InitDradaVan(Me.Name, True)
+                JctInGroup_RENVEVIAGrid.InitRENVEVIAGrid(Me.Name, True)
 
                 'Initiate the Grid as Objects
                 FirstRow = 1
@@ -720,8 +720,8 @@ Partial Friend Class SizingDesignRequirements_UC
                 DDCRowIndex = 0
 
                 'clear out the "-1" column
-                JctInGroup_DradaVan.Cols = JctConstraints.NumConstraintSets + 2
-                JctInGroup_DradaVan.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, JctInGroup_DradaVan.Cols - 1) = True
+                JctInGroup_RENVEVIAGrid.Cols = JctConstraints.NumConstraintSets + 2
+                JctInGroup_RENVEVIAGrid.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0, DDCRowIndex, JctInGroup_RENVEVIAGrid.Cols - 1) = True
                 IsFirstRow = True
                 For i = FirstRow To LastRow
                     Count = JctIndices(i)
@@ -729,8 +729,8 @@ Partial Friend Class SizingDesignRequirements_UC
                     ' only for those that pass this test.
                     If JctObj(Count).JctUsesGeneralConstraints Then
 
-                        JctInGroup_DradaVan.AddItem("")
-                        JctInGroup_DradaVan.InitCellDataStructForRow(JctInGroup_DradaVan.Rows - 1)
+                        JctInGroup_RENVEVIAGrid.AddItem("")
+                        JctInGroup_RENVEVIAGrid.InitCellDataStructForRow(JctInGroup_RENVEVIAGrid.Rows - 1)
 
                         'Load the Jct Number for the row
                         DDCRowIndex = DDCRowIndex + 1
@@ -738,7 +738,7 @@ Partial Friend Class SizingDesignRequirements_UC
                         If JctObj(Count).SpecificJunctionType.optimizeflag = optlevelEnum.optlevelDependentDesignCase And IsFirstRow Then
                             IsFirstRow = False
 
-                            JctInGroup_DradaVan.MergeRow(DDCRowIndex) = True
+                            JctInGroup_RENVEVIAGrid.MergeRow(DDCRowIndex) = True
 
                             Dim cr2 As C1.Win.C1FlexGrid.CellRange = New C1.Win.C1FlexGrid.CellRange()
 
@@ -749,64 +749,64 @@ Partial Friend Class SizingDesignRequirements_UC
 
                             ' With no junction constraint sets there are no columns past the type
                             ' column to blank.
-                            If JctInGroup_DradaVan.Cols > 2 Then
-                                cr2 = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 2, DDCRowIndex, JctInGroup_DradaVan.Cols - 1)
+                            If JctInGroup_RENVEVIAGrid.Cols > 2 Then
+                                cr2 = GRD_DesignReqApplication.GetCellRange(DDCRowIndex, 2, DDCRowIndex, JctInGroup_RENVEVIAGrid.Cols - 1)
                                 cr2.Data = ""
                             End If
 
 
-                            CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorNotInGroup))), DDCRowIndex, 0, DDCRowIndex, JctInGroup_DradaVan.Cols - 1)
+                            CommonControls.SetGridCellColor(GRD_DesignReqApplication, System.Windows.Forms.ControlPaint.LightLight(System.Windows.Forms.ControlPaint.Light(SizingPrefs.SizingColors.Item(sizingColorsEnum.sizingColorNotInGroup))), DDCRowIndex, 0, DDCRowIndex, JctInGroup_RENVEVIAGrid.Cols - 1)
                             CommonControls.SetGridCellDataString(GRD_DesignReqApplication, "DDC", DDCRowIndex, 0)
 
-                            JctInGroup_DradaVan.RowData(DDCRowIndex) = 0
+                            JctInGroup_RENVEVIAGrid.RowData(DDCRowIndex) = 0
 
-                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_DradaVan.Rows - 1, 0)
+                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_RENVEVIAGrid.Rows - 1, 0)
                             CommonControls.SetGridCellItalic(GRD_DesignReqApplication, True, DDCRowIndex, 0)
 
                             'make a row underneith it that can expand and contract
-                            JctInGroup_DradaVan.AddItem("")
-                            JctInGroup_DradaVan.InitCellDataStructForRow(JctInGroup_DradaVan.Rows - 1)
+                            JctInGroup_RENVEVIAGrid.AddItem("")
+                            JctInGroup_RENVEVIAGrid.InitCellDataStructForRow(JctInGroup_RENVEVIAGrid.Rows - 1)
                             DDCRowIndex = DDCRowIndex + 1
 
-                            JctInGroup_DradaVan.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
+                            JctInGroup_RENVEVIAGrid.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
                             ' The type text goes in column 1 and is shaded with column 0, so both
                             ' read as row labels.
-                            JctInGroup_DradaVan.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 1) = "" & ComponentData.JunctionTypeText(JctObj(Count).JctType) & ""
+                            JctInGroup_RENVEVIAGrid.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 1) = "" & ComponentData.JunctionTypeText(JctObj(Count).JctType) & ""
 
-                            JctInGroup_DradaVan.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0) = True
-                            JctInGroup_DradaVan.RowData(DDCRowIndex) = Count
+                            JctInGroup_RENVEVIAGrid.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0) = True
+                            JctInGroup_RENVEVIAGrid.RowData(DDCRowIndex) = Count
 
-                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_DradaVan.Rows - 1, 0)
-                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_DradaVan.Rows - 1, 1)
+                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_RENVEVIAGrid.Rows - 1, 0)
+                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_RENVEVIAGrid.Rows - 1, 1)
                             CommonControls.SetGridCellColor(GRD_DesignReqApplication, SystemColors.Control, DDCRowIndex, 0, DDCRowIndex, 1)
 
                         Else
-                            JctInGroup_DradaVan.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
+                            JctInGroup_RENVEVIAGrid.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 0) = JctObj(Count).NumberAndName(True, 1, True)
 
-                            JctInGroup_DradaVan.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 1) = "" & ComponentData.JunctionTypeText(JctObj(Count).JctType) & ""
+                            JctInGroup_RENVEVIAGrid.Cell(CellPropertySettings.flexcpText, DDCRowIndex, 1) = "" & ComponentData.JunctionTypeText(JctObj(Count).JctType) & ""
 
-                            JctInGroup_DradaVan.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0) = True
+                            JctInGroup_RENVEVIAGrid.Cell(CellPropertySettings.flexcpFontBold, DDCRowIndex, 0) = True
 
-                            JctInGroup_DradaVan.RowData(DDCRowIndex) = Count
-                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_DradaVan.Rows - 1, 0)
-                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_DradaVan.Rows - 1, 1)
+                            JctInGroup_RENVEVIAGrid.RowData(DDCRowIndex) = Count
+                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_RENVEVIAGrid.Rows - 1, 0)
+                            CommonControls.SetGridCellAlignment(GRD_DesignReqApplication, C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter, JctInGroup_RENVEVIAGrid.Rows - 1, 1)
                             CommonControls.SetGridCellColor(GRD_DesignReqApplication, SystemColors.Control, DDCRowIndex, 0, DDCRowIndex, 1)
 
                         End If
                     End If
                 Next i
 
-                For i = 0 To JctInGroup_DradaVan.Cols - 1
-                    JctInGroup_DradaVan.FixedAlignment(i) = AlignmentSettings.flexAlignCenterCenter
-                    JctInGroup_DradaVan.ColAlignment(i) = AlignmentSettings.flexAlignLeftBottom
+                For i = 0 To JctInGroup_RENVEVIAGrid.Cols - 1
+                    JctInGroup_RENVEVIAGrid.FixedAlignment(i) = AlignmentSettings.flexAlignCenterCenter
+                    JctInGroup_RENVEVIAGrid.ColAlignment(i) = AlignmentSettings.flexAlignLeftBottom
 
                 Next i
 
                 CommonControls.SizeGridGeneric(GRD_DesignReqApplication, 10, 0, False, False)
 
-                JctInGroup_DradaVan.Visible = True
+                JctInGroup_RENVEVIAGrid.Visible = True
 
-                JctInGroup_DradaVan = Nothing
+                JctInGroup_RENVEVIAGrid = Nothing
 
         End Select
 

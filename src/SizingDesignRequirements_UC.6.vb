@@ -159,7 +159,7 @@ Partial Friend Class SizingDesignRequirements_UC
 
 		'Initialize Grid
 		With Me.GRD_DesignRequirements
-			.InitDradaVan(Me.Name, True)
+			.InitRENVEVIAGrid(Me.Name, True)
 			.Visible = False
 			.Clear()
 			' Clearing to zero rows and adding one item leaves exactly the header row. Constraint

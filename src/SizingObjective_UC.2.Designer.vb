@@ -4,19 +4,19 @@ Partial Class SizingObjective_UC
     Public WithEvents FRM_EnergyCost As System.Windows.Forms.GroupBox
     Public WithEvents OPT_EnergyCostSource_ThisInformation As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnergyCostSource_CostDatabases As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EnergyMonetaryUnit As CodeBase.SelteVel
-    Public WithEvents CMB_EnergyCostPerUnits As CodeBase.SelteVel
+    Public WithEvents CMB_EnergyMonetaryUnit As CodeBase.UnitComboBox
+    Public WithEvents CMB_EnergyCostPerUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_EnergyCost As System.Windows.Forms.TextBox
     Public WithEvents LBL_EnergyExplanation As System.Windows.Forms.Label
     Public WithEvents LBL_EnergyPer As System.Windows.Forms.Label
     Public WithEvents LBL_EnergyCost As System.Windows.Forms.Label
     Public WithEvents FRM_SystemLife As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_MaxInitialCostUnits As CodeBase.SelteVel
+    Public WithEvents CMB_MaxInitialCostUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_MaxInitialCost As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RatePerPeriod As CodeBase.SelteVel
+    Public WithEvents CMB_RatePerPeriod As CodeBase.UnitComboBox
     Public WithEvents TXT_InflationRate As System.Windows.Forms.TextBox
     Public WithEvents TXT_InterestRate As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SystemLifeUnits As CodeBase.SelteVel
+    Public WithEvents CMB_SystemLifeUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_Life As System.Windows.Forms.TextBox
     Public WithEvents LBL_Percent_Inflation As System.Windows.Forms.Label
     Public WithEvents LBL_Percent_Interest As System.Windows.Forms.Label
@@ -35,7 +35,7 @@ Partial Class SizingObjective_UC
     Friend WithEvents FRM_CostSettings As System.Windows.Forms.GroupBox
     Public WithEvents CHK_AlwaysWarn As System.Windows.Forms.CheckBox
     Friend WithEvents LSB_CostProfiles As System.Windows.Forms.ListBox
-    Public WithEvents GRD_CostTypes As CodeBase.DradaVan
+    Public WithEvents GRD_CostTypes As CodeBase.RENVEVIAGrid
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents OPT_NoSizing As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_CostReport As System.Windows.Forms.RadioButton

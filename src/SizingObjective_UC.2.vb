@@ -16,7 +16,7 @@ Private Sub GRD_CostTypes_Click(ByVal eventSender As System.Object, ByVal eventA
         ' This keeps GridSelectionChanged from calling SetOptControlStatus; it is called once
         ' below instead.
         StatusUpdateQueued = True
-        Dim GRD As DradaVan
+        Dim GRD As RENVEVIAGrid
         GRD = GRD_CostTypes
         ' Columns that are hatched out in the current mode cannot be picked. No sizing allows only
         ' column 3, and cost report allows columns 2 and 3.
@@ -67,7 +67,7 @@ End Sub
 
         CheckedVal = CellCheckedSettings.Checked
 
-         Dim GRD As DradaVan
+         Dim GRD As RENVEVIAGrid
         Dim j As Integer
         GRD = GRD_CostTypes
         j = 1

@@ -253,7 +253,7 @@ Partial Module SolveMod
             ' Levels start at 1, so resetting to 0 makes the first shown row always differ and
             ' become a subtotal row.
             CurrentSubtotalLevel = 0
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
             For RowIndx = 1 To ptr
                 If ObjectType(RowIndx) = ComponentData.objtypesEnum.objtypePipe Or ObjectType(RowIndx) = ComponentData.objtypesEnum.objtypeLoss Then
                     If ObjectType(RowIndx) = ComponentData.objtypesEnum.objtypePipe Then

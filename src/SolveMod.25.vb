@@ -127,7 +127,7 @@ Partial Module SolveMod
             ' re-initialisation keeps the font the grid already had.
             If TimeStep <= 0 Then 'this was some kind of initialization time
                 Dim TmpFont As Font = .Font
-                .InitDradaVan(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
                 .Font = TmpFont
             End If
 
@@ -726,7 +726,7 @@ SkipAxialPoints:
 
                 ' Unlike the Pipes grid, this grid is always re-initialised, and its font is not
                 ' kept.
-                .InitDradaVan(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
 
 
                 If SetupOutput Then

@@ -80,7 +80,7 @@ Partial Module SolveMod
         With FORMOutput.GRD_PipeOptOutput
             .Tag = FORMOutput.GridTagPipeOptimization
             .Dock = DockStyle.Fill
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
             .Redraw = C1.Win.C1FlexGrid.Classic.RedrawSettings.flexRDDirect
             .Visible = False
             .Rows = MaxRow
@@ -341,7 +341,7 @@ Partial Module SolveMod
             .Visible = False
             .Tag = FORMOutput.GridTagJctTransient
             .Dock = DockStyle.Fill
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
 
             If JctCounter = 1 Then
                 .Enabled = False

@@ -528,10 +528,10 @@ Partial Module SolveMod
                 .GRD_TransientPipeOutput.AllowDragging = AllowDraggingEnum.Columns
                 .GRD_PipeHeatTransfer.AllowDragging = AllowDraggingEnum.Columns
             End With
-            For Each grd As DradaVan In FORMOutput.GRDLST_JunctionOutput
+            For Each grd As RENVEVIAGrid In FORMOutput.GRDLST_JunctionOutput
                 If Not grd Is Nothing Then grd.AllowDragging = AllowDraggingEnum.Columns
             Next
-            For Each grd As DradaVan In FORMOutput.GRDLST_Summary
+            For Each grd As RENVEVIAGrid In FORMOutput.GRDLST_Summary
                 If Not grd Is Nothing Then grd.AllowDragging = AllowDraggingEnum.Columns
             Next
             FORMMDI.displayStatus(GetTrimmedScenarioName(ScenarioMgr.CurrentPathName, "Scenario: "))

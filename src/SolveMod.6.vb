@@ -419,7 +419,7 @@ Partial Module SolveMod
 			.Cols = NumCols + 1 + ColOffset
 			.Tag = FORMOutput.GridTagPipeHeatTransfer
 
-			.InitDradaVan(FORMOutput.Name, True)
+			.InitRENVEVIAGrid(FORMOutput.Name, True)
 
 			.Enabled = True
 		End With

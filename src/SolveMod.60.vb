@@ -90,7 +90,7 @@ Partial Module SolveMod
         With FORMOutput.GRDLST_Summary(11)
             .Clear()
             If SetupOutput Then
-                .InitDradaVan(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
                 .Dock = DockStyle.Fill
                 .Tag = "Solution Balance Summary"
                 .Cols = 4

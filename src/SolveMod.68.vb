@@ -166,7 +166,7 @@ Partial Module SolveMod
 					'       from the tab strip if necessary
 					.Tag = FORMOutput.GridTagSummary(5)
 					.Dock = System.Windows.Forms.DockStyle.Fill
-					.InitDradaVan(FORMOutput.Name, True)
+					.InitRENVEVIAGrid(FORMOutput.Name, True)
 					
 					' ParamID is reused below as the previous row's RowData; starting at 0 makes
 					' the first row open a group unless its RowData is 0.

@@ -114,7 +114,7 @@ Partial Module SolveMod
 					.Clear()
 					.Tag = FORMOutput.GridTagSummary(Output_Form.summarygridEnum.summarygridTank)
 					.Dock = DockStyle.Fill
-					.InitDradaVan(FORMOutput.Name, True)
+					.InitRENVEVIAGrid(FORMOutput.Name, True)
 					
 					OID = 0
 					.Rows = 1 'reset .rows to right value before setting it to the right values

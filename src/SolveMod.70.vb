@@ -41,7 +41,7 @@ Partial Module SolveMod
             .Tag = "Junction Deltas"
             .Cols = 5
             .Rows = NumJctDeltas + 1
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
             .Row = 0
 
             ' Make column headings

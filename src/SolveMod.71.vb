@@ -185,7 +185,7 @@ Partial Module SolveMod
                     .Clear()
                     .Tag = FORMOutput.GridTagSummary(1)
                     .Dock = System.Windows.Forms.DockStyle.Fill
-                    .InitDradaVan(FORMOutput.Name, True)
+                    .InitRENVEVIAGrid(FORMOutput.Name, True)
                     OldGroup = 0
                     .Rows = NumberOfParams
                     ' The name column, k data columns and the optional diagram column; for example

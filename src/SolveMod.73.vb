@@ -301,7 +301,7 @@ Partial Module SolveMod
                 .Clear()
                 .Tag = FORMOutput.GridTagSummary(3)
                 .Dock = DockStyle.Fill
-                .InitDradaVan(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
                 OldScenario = 0
                 ' Only the header row is kept. AddItem then appends rows in order, so grid row N
                 ' shows valve item N.

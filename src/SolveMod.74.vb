@@ -188,7 +188,7 @@ Partial Module SolveMod
                 'Make sure that fonts are not scaled (don't know if this is an issue yet)
                 '----------------
                 With FORMOutput.GRDLST_JunctionOutput(0)
-                    .InitDradaVan(FORMOutput.Name, True)
+                    .InitRENVEVIAGrid(FORMOutput.Name, True)
                     'Point to the cell structure used for every non-sized grid in Output
                     .Dock = DockStyle.Fill
                 End With
@@ -302,7 +302,7 @@ Partial Module SolveMod
                             End With
                             ' to be set later in code but is needed
                             With FORMOutput.GRDLST_JunctionOutput(TabIndexArray(Row))
-                                .InitDradaVan(FORMOutput.Name, True) 'Point to the cell structure used for every non-sized grid in Output
+                                .InitRENVEVIAGrid(FORMOutput.Name, True) 'Point to the cell structure used for every non-sized grid in Output
                                 .Dock = DockStyle.Fill
                             End With
                             .TabPages.Add(JctTypeTab)
@@ -817,7 +817,7 @@ SkipShownParamsLoop:
                 'Initialize data structure
                 .Tag = FORMOutput.GridTagJctComposition  'Add Tag
                 .Dock = DockStyle.Fill
-                .InitDradaVan(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
 
 
                 If SetupOutput Then

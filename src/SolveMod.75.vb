@@ -99,7 +99,7 @@ Partial Module SolveMod
 				.Cols = MaxCols
 
 				.Dock = DockStyle.Fill
-				.InitDradaVan(FORMOutput.Name, True)
+				.InitRENVEVIAGrid(FORMOutput.Name, True)
 				FORMOutput.GRD_JunctionLoss.Redraw = C1.Win.C1FlexGrid.Classic.RedrawSettings.flexRDDirect
 			End With
 		Else

@@ -333,7 +333,7 @@ Partial Module SolveMod
             .Clear()
             .Tag = FORMOutput.GridTagSummary(4)
             .Dock = DockStyle.Fill
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
 
             'There are NumParams distinct types of output.  For each, we need to dispay the min and max spatial
             'values of each type for each time step. Each time step will have TotalComps rows (if we were to put them

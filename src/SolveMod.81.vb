@@ -99,7 +99,7 @@ Partial Module SolveMod
             .Clear()
             .Tag = FORMOutput.GridTagSummary(2)
             .Dock = DockStyle.Fill
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
 
             ' Integer division matches the time loop below: with 100 total steps and frequency 10
             ' this gives 11 rows (0, 10, ..., 100). With 95 total steps it gives 10 rows, ending

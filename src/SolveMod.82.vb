@@ -66,7 +66,7 @@ Partial Module SolveMod
 			.GRDLST_Summary(6).Tag = .GridTagSummary(6)
 		End With
 		GlobalDeclarations.FORMOutput.GRDLST_Summary(6).Dock = DockStyle.Fill
-		GlobalDeclarations.FORMOutput.GRDLST_Summary(6).InitDradaVan(GlobalDeclarations.FORMOutput.Name, True)
+		GlobalDeclarations.FORMOutput.GRDLST_Summary(6).InitRENVEVIAGrid(GlobalDeclarations.FORMOutput.Name, True)
 
 		' Rows per exchanger, one per saved time step including step 0. For example, 100 steps
 		' saved every 10 gives 100 \ 10 + 1 = 11 rows.

@@ -92,7 +92,7 @@ Partial Module SolveMod
             .Clear()
 			.Tag = FORMOutput.GridTagSummary(8)
 			.Dock = DockStyle.Fill
-			.InitDradaVan(FORMOutput.Name, True)
+			.InitRENVEVIAGrid(FORMOutput.Name, True)
 
 			' Integer division gives the number of sampled steps, including step 0. For example,
 			' 100 steps at frequency 10 give 11 rows (0, 10, ..., 100).

@@ -98,7 +98,7 @@ Partial Module SolveMod
 
             .Cols = Count2
             .Dock = DockStyle.Fill
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
             .Enabled = True
         End With
 

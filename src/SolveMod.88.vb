@@ -34,7 +34,7 @@ Partial Module SolveMod
         Dim NumRows As Integer
         Dim RowString As String
         Dim sidx As Integer
-        Dim AFTRow As DradaVan
+        Dim AFTRow As RENVEVIAGrid
         Dim GridRank As Integer
 
         ' Without GSC use access the grid and tab are left untouched.
@@ -99,7 +99,7 @@ Partial Module SolveMod
                 Next Idx
                 .Cols = GridRank
                 .Dock = System.Windows.Forms.DockStyle.Fill
-                .InitDradaVan(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
                 .Enabled = True
 
             End If

@@ -101,7 +101,7 @@ Module Solver3
 
             .Dock = DockStyle.Fill
 
-            .InitDradaVan(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
 
             .OutlineBar = C1.Win.C1FlexGrid.Classic.OutlineBarSettings.Simple
 

@@ -180,7 +180,7 @@ Friend Class SortOutput_Form
         Dim SortKey(GridData.Rows - 1) As Integer
         Dim i, NumRows As Integer
         Dim SortingTxt As Boolean
-        Dim TempArray(GridData.Rows - 1, GridData.Cols - 1) As DradaVan.RENVEVIACellDataStruct
+        Dim TempArray(GridData.Rows - 1, GridData.Cols - 1) As RENVEVIAGrid.RENVEVIACellDataStruct
         Dim j As Integer
         Dim CancelFORM As New Cancel_Form
 

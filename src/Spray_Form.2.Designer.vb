@@ -1,7 +1,7 @@
 Partial Class Spray_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_SecondEvent As UnitComboBox
     Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label

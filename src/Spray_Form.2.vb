@@ -22,9 +22,9 @@ Partial Class Spray_Form
     ''' </summary>
     Public WithEvents FRM_FillingDrainingVentProperties As GroupBox
     Public WithEvents TXT_FillingDrainingGasTemperature As TextBox
-    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As SelteVel
+    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As UnitComboBox
     Public WithEvents TXT_FillingDrainingGasCdA As TextBox
-    Public WithEvents CMB_FillingDrainingGasCdAUnits As SelteVel
+    Public WithEvents CMB_FillingDrainingGasCdAUnits As UnitComboBox
 
     Public Sub cSetupFormBeforeLoad() Implements Junction_Mod.iCommonJunctionForm.cSetupFormBeforeLoad
         ' Forwards to SetupFormBeforeLoad so shared junction code can run this form's setup
@@ -130,7 +130,7 @@ Partial Class Spray_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -140,12 +140,12 @@ Partial Class Spray_Form
             Return CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -294,9 +294,9 @@ Partial Class Spray_Form
             Return New TextBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            Return New SelteVel
+            Return New UnitComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_BaseArea() As System.Windows.Forms.TextBox Implements Junction_Mod.iCommonJunctionForm.cTXT_BaseArea
@@ -497,7 +497,7 @@ Partial Class Spray_Form
             Return TXT_EventValue_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As SelteVel Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As UnitComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits_FirstEvent
         End Get
@@ -577,7 +577,7 @@ Partial Class Spray_Form
             Return TXT_EventValue_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As SelteVel Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As UnitComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get

@@ -1,9 +1,9 @@
 Partial Class Spray_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_InitialPressureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_InitialPressureUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.UnitComboBox
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
     Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox

@@ -172,7 +172,7 @@ Public ReadOnly Property cTXT_FillingDrainingGasCdA As System.Windows.Forms.Text
         Return TXT_FillingDrainingGasCdA
     End Get
 End Property
-Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits As SelteVel Implements iFillingDraining.cCMB_FillingDrainingGasCdAUnits
+Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits As UnitComboBox Implements iFillingDraining.cCMB_FillingDrainingGasCdAUnits
     Get
         Return CMB_FillingDrainingGasCdAUnits
     End Get
@@ -182,7 +182,7 @@ Public ReadOnly Property cTXT_FillingDrainingGasTemperature As System.Windows.Fo
         Return TXT_FillingDrainingGasTemperature
     End Get
 End Property
-Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits As SelteVel Implements iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
+Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits As UnitComboBox Implements iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
     Get
         Return CMB_FillingDrainingGasTemperatureUnits
     End Get

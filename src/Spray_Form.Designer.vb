@@ -6,7 +6,7 @@ Partial Class Spray_Form
     Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
     Public WithEvents TAB_Curve As RENVEVIATab
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As UnitComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents LBL_Sparger As System.Windows.Forms.Label
     Public WithEvents LBL_Loss As System.Windows.Forms.Label
@@ -14,7 +14,7 @@ Partial Class Spray_Form
     Public WithEvents LBL_SprinklerPer As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents TAB_LossModel As RENVEVIATabPage
-    Public WithEvents CMB_ElevDeltaUnits As SelteVel
+    Public WithEvents CMB_ElevDeltaUnits As UnitComboBox
     Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
@@ -27,7 +27,7 @@ Partial Class Spray_Form
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
     Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_FirstEvent As UnitComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
     Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox

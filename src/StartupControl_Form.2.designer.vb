@@ -25,7 +25,7 @@ Partial Class StartupControl_Form
     Friend WithEvents OPT_DrawModeIsometric As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_DrawMode2D As System.Windows.Forms.RadioButton
     Public WithEvents FRM_InitialValues As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_AmbientPressureUnits As SelteVel
+    Public WithEvents CMB_AmbientPressureUnits As UnitComboBox
     Public WithEvents TXT_AmbientPressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_AbmientPressure As System.Windows.Forms.Label
     Public WithEvents TXT_HWValue As System.Windows.Forms.TextBox
@@ -41,7 +41,7 @@ Partial Class StartupControl_Form
     Friend WithEvents PNL_SampleUnits As System.Windows.Forms.Panel
     Public WithEvents TVW_SampleUnits As System.Windows.Forms.TreeView
     Friend WithEvents BTN_CloseUnitTreeView As System.Windows.Forms.Button
-    Friend WithEvents CMB_PressureUnits As SelteVel
+    Friend WithEvents CMB_PressureUnits As UnitComboBox
     Friend WithEvents TXT_Pressure As System.Windows.Forms.TextBox
     Friend WithEvents LBL_FluidPressure As System.Windows.Forms.Label
     Friend WithEvents NavBarGroupPipeMaterial As DevExpress.XtraNavBar.NavBarGroupControlContainer

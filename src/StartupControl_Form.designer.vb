@@ -34,7 +34,7 @@ Partial Class StartupControl_Form
     Friend WithEvents CHK_UpdateOutputControl As CheckBox
     Friend WithEvents OPT_NoFluid As RadioButton
     Friend WithEvents CMB_RecentFluids As RENVEVIAComboBox
-    Friend WithEvents CMB_TemperatureUnits As SelteVel
+    Friend WithEvents CMB_TemperatureUnits As UnitComboBox
     Friend WithEvents PNL_FastTrackContainer As Panel
     Friend WithEvents PNL_GettingStartedContainer As Panel
     Friend WithEvents PNL_OpenModelContainer As Panel

@@ -19,7 +19,7 @@ Partial Class Tank_Form
     Public WithEvents OPT_TableTab_DepthType_Elevation As RadioButton
     Public WithEvents BTN_DepthDefault As Button
     Friend WithEvents LBL_PipeDepthUnits As Label
-    Public WithEvents CMB_PipeDepthUnits As SelteVel
+    Public WithEvents CMB_PipeDepthUnits As UnitComboBox
     Friend WithEvents FRM_VariableTankDiagram As Panel
     Friend WithEvents LBL_TankDiagramBottom As Label
     Friend WithEvents LBL_TankVolume As Label
@@ -28,7 +28,7 @@ Partial Class Tank_Form
     Public WithEvents FRM_TankGeometry As GroupBox
     Friend WithEvents BTN_EditAreaGrid As AFTButtonSplit
     Friend WithEvents LBL_TankVolumeUnits As Label
-    Public WithEvents CMB_TankVolumeUnits As SelteVel
+    Public WithEvents CMB_TankVolumeUnits As UnitComboBox
     Public WithEvents GRD_TankVolume As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents BTN_MakePipesSame As Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -38,9 +38,9 @@ Partial Class Tank_Form
     Public WithEvents LBL_ReferenceElev As Label
     Public WithEvents FRM_ReservoirData As Panel
     Public WithEvents TXT_LiquidTemperature As TextBox
-    Public WithEvents CMB_LiquidTemperatureUnits As SelteVel
+    Public WithEvents CMB_LiquidTemperatureUnits As UnitComboBox
     Public WithEvents TXT_LiquidDensity As TextBox
-    Public WithEvents CMB_LiquidDensityUnits As SelteVel
+    Public WithEvents CMB_LiquidDensityUnits As UnitComboBox
     Public WithEvents LBL_LiquidTemperature As Label
     Public WithEvents LBL_LiquidDensity As Label
     Friend WithEvents FRM_LiquidSurfaceBasis As Panel
@@ -48,7 +48,7 @@ Partial Class Tank_Form
     Public WithEvents OPT_LiquidSurfaceType_Absolute As RadioButton
     Friend WithEvents FRM_TankArea As Panel
     Friend WithEvents BTN_VariableTankArea As Button
-    Public WithEvents CMB_TankAreaUnits As SelteVel
+    Public WithEvents CMB_TankAreaUnits As UnitComboBox
     Public WithEvents LBL_CrossSection As Label
     Public WithEvents TXT_TankArea As TextBox
     Public WithEvents OPT_TankArea_Constant As RadioButton

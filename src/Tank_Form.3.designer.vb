@@ -9,7 +9,7 @@ Partial Class Tank_Form
 
     Public WithEvents TXT_TankBottom As System.Windows.Forms.TextBox
 
-    Public WithEvents CMB_TankBottomUnits As CodeBase.SelteVel
+    Public WithEvents CMB_TankBottomUnits As CodeBase.UnitComboBox
 
     Public WithEvents LBL_TankHeight As System.Windows.Forms.Label
 
@@ -17,15 +17,15 @@ Partial Class Tank_Form
 
     Public WithEvents TXT_SurfacePressure As System.Windows.Forms.TextBox
 
-    Public WithEvents CMB_MinPressureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_MinPressureUnits As CodeBase.UnitComboBox
 
-    Public WithEvents CMB_SurfacePressureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_SurfacePressureUnits As CodeBase.UnitComboBox
 
     Public WithEvents TXT_MinPressure As System.Windows.Forms.TextBox
 
     Public WithEvents CHK_MinPressure As System.Windows.Forms.CheckBox
 
-    Public WithEvents CMB_MaxPressureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_MaxPressureUnits As CodeBase.UnitComboBox
 
     Public WithEvents TXT_MaxPressure As System.Windows.Forms.TextBox
 
@@ -59,11 +59,11 @@ Partial Class Tank_Form
 
     Public WithEvents TXT_PipeDepth As System.Windows.Forms.TextBox
 
-    Public WithEvents CMB_DepthUnits As CodeBase.SelteVel
+    Public WithEvents CMB_DepthUnits As CodeBase.UnitComboBox
 
     Friend WithEvents FRM_LiquidElevation As System.Windows.Forms.Panel
 
-    Public WithEvents CMB_LiquidElevationUnits As CodeBase.SelteVel
+    Public WithEvents CMB_LiquidElevationUnits As CodeBase.UnitComboBox
 
     Public WithEvents TXT_LiquidElevation As System.Windows.Forms.TextBox
 
@@ -71,7 +71,7 @@ Partial Class Tank_Form
 
     Public WithEvents TXT_TankHeight As System.Windows.Forms.TextBox
 
-    Public WithEvents CMB_TankHeightUnits As CodeBase.SelteVel
+    Public WithEvents CMB_TankHeightUnits As CodeBase.UnitComboBox
 
     Friend WithEvents IMG_ReservoirDiagram As System.Windows.Forms.PictureBox
 
@@ -83,13 +83,13 @@ Partial Class Tank_Form
 
     Public WithEvents FRM_TankConditions As System.Windows.Forms.GroupBox
 
-    Public WithEvents CMB_TankPressureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_TankPressureUnits As CodeBase.UnitComboBox
 
     Public WithEvents TXT_TankPressure As System.Windows.Forms.TextBox
 
     Public WithEvents TXT_TankTemperature As System.Windows.Forms.TextBox
 
-    Public WithEvents CMB_TankTemperatureUnits As CodeBase.SelteVel
+    Public WithEvents CMB_TankTemperatureUnits As CodeBase.UnitComboBox
 
     Public WithEvents CMB_TankFluid As CodeBase.RENVEVIAComboBox
 

@@ -4,11 +4,11 @@ Partial Class Tank_Form
     Inherits System.Windows.Forms.Form
     Implements iCommonJunctionForm, iCommonJunctionTransientform
 
-    Public WithEvents CMB_InitialVolumeUnits As SelteVel
-    Public WithEvents CMB_HeatUnits As SelteVel
+    Public WithEvents CMB_InitialVolumeUnits As UnitComboBox
+    Public WithEvents CMB_HeatUnits As UnitComboBox
     Public WithEvents FRM_TransientAccuracy As GroupBox
     Public WithEvents BTN_TransAccInfo As Button
-    Public WithEvents CMB_Known_Initially As SelteVel
+    Public WithEvents CMB_Known_Initially As UnitComboBox
 
 #Region " Windows Form Designer generated code "
 
@@ -125,7 +125,7 @@ Partial Class Tank_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -141,15 +141,15 @@ Partial Class Tank_Form
     ''' This is a fresh combo each call, so a unit chosen through it is lost at once. Shared code
     ''' must not expect to read back a unit it set here.
     ''' </summary>
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
-            Return New SelteVel()
+            Return New UnitComboBox()
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
-            Return New SelteVel()
+            Return New UnitComboBox()
         End Get
     End Property
 
@@ -315,9 +315,9 @@ Partial Class Tank_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            Return New SelteVel()
+            Return New UnitComboBox()
         End Get
     End Property
 
@@ -492,7 +492,7 @@ Partial Class Tank_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits_FirstEvent
         End Get
@@ -586,7 +586,7 @@ Partial Class Tank_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get

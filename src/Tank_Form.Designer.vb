@@ -25,7 +25,7 @@ Partial Class Tank_Form
     Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_FirstEvent As UnitComboBox
     Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
@@ -35,7 +35,7 @@ Partial Class Tank_Form
     Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
     Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_SecondEvent As UnitComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
     Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox

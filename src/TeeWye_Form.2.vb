@@ -132,7 +132,7 @@ Partial Class TeeWye_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
@@ -144,13 +144,13 @@ Partial Class TeeWye_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -322,9 +322,9 @@ Partial Class TeeWye_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            Return New SelteVel()
+            Return New UnitComboBox()
         End Get
     End Property
 

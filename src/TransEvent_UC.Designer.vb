@@ -35,7 +35,7 @@ Partial Class TransEvent_UC
         Me.CMB_EventSecondObject = New CodeBase.RENVEVIAComboBox()
         Me.CMB_EventFirstLocation = New CodeBase.RENVEVIAComboBox()
         Me.CMB_EventFirstObject = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventValueUnits = New CodeBase.SelteVel()
+        Me.CMB_EventValueUnits = New CodeBase.UnitComboBox()
         Me.CMB_EventOperator = New CodeBase.RENVEVIAComboBox()
         Me.CMB_EventParameter = New CodeBase.RENVEVIAComboBox()
         Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
@@ -212,7 +212,7 @@ Partial Class TransEvent_UC
     Friend WithEvents LBL_EventSecondObject As System.Windows.Forms.Label
     Friend WithEvents CMB_EventParameter As CodeBase.RENVEVIAComboBox
     Friend WithEvents CMB_EventOperator As CodeBase.RENVEVIAComboBox
-    Friend WithEvents CMB_EventValueUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_EventValueUnits As CodeBase.UnitComboBox
     Friend WithEvents CMB_EventFirstObject As CodeBase.RENVEVIAComboBox
     Friend WithEvents CMB_EventFirstLocation As CodeBase.RENVEVIAComboBox
     Friend WithEvents CMB_EventSecondLocation As CodeBase.RENVEVIAComboBox

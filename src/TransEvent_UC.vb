@@ -104,7 +104,7 @@ Partial Friend Class TransEvent_UC
             Return TXT_EventValue
         End Get
     End Property
-    Friend ReadOnly Property cCMB_EventValueUnits_FirstEvent As SelteVel Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Friend ReadOnly Property cCMB_EventValueUnits_FirstEvent As UnitComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits
         End Get
@@ -180,9 +180,9 @@ Partial Friend Class TransEvent_UC
             Return New TextBox
         End Get
     End Property
-    Friend ReadOnly Property cCMB_EventValueUnits_SecondEvent As SelteVel Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Friend ReadOnly Property cCMB_EventValueUnits_SecondEvent As UnitComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
-            Return New SelteVel
+            Return New UnitComboBox
         End Get
     End Property
     Friend ReadOnly Property cCMB_EventFirstObject_SecondEvent As RENVEVIAComboBox Implements Junction_Mod.iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent

@@ -28,7 +28,7 @@ Partial Class TransferPipeLayout_Form
     Friend WithEvents pnlAllCollapse As System.Windows.Forms.Panel
     Friend WithEvents pnlAll As System.Windows.Forms.Panel
     Friend WithEvents btn_Materials As System.Windows.Forms.Button
-    Friend WithEvents CMB_ImportLengthUnits As SelteVel
+    Friend WithEvents CMB_ImportLengthUnits As UnitComboBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents TreeList_Pipes As DevExpress.XtraTreeList.TreeList

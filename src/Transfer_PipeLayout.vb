@@ -12,9 +12,9 @@ Imports Northwoods.Go
 Partial Class TransferPipeLayout_Form
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents CMB_ImportDiameterUnits As CodeBase.SelteVel
+    Friend WithEvents CMB_ImportDiameterUnits As CodeBase.UnitComboBox
     Friend WithEvents GRD_PipeSpecs As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_FrictionUnits As CodeBase.SelteVel
+    Public WithEvents CMB_FrictionUnits As CodeBase.UnitComboBox
     Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
     Public WithEvents CMB_FrictionType As CodeBase.RENVEVIAComboBox
     Friend WithEvents CMB_PipeSpec As System.Windows.Forms.ComboBox

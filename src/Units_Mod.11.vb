@@ -60,7 +60,7 @@ Partial Module Units_Mod
     ''' Returns True if the unit was already listed or has just been added. Returns False if the
     ''' unit is unknown or outside UnitType, and the combo is then left untouched.
     ''' </summary>
-    Friend Function LoadMissingUnitIntoCombo(ByVal LocalCombo As SelteVel, ByVal UnitType As Integer, ByVal MissingUnit As String, Optional ByVal SelectMissingUnits As Boolean = True) As Boolean
+    Friend Function LoadMissingUnitIntoCombo(ByVal LocalCombo As UnitComboBox, ByVal UnitType As Integer, ByVal MissingUnit As String, Optional ByVal SelectMissingUnits As Boolean = True) As Boolean
         Dim ListIndex As Integer
         Dim ListSize As Integer
         Dim Present As Boolean

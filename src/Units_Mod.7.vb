@@ -192,55 +192,55 @@ Partial Module Units_Mod
         Return False
     End Function
 
-    Friend Sub Load_Area_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Area_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 1)
     End Sub
 
-    Friend Sub Load_Conductivity_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Conductivity_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 15)
     End Sub
 
-    Public Sub Load_ConvectionCoefficent_Units(ByRef Combo As SelteVel)
+    Public Sub Load_ConvectionCoefficent_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 17)
     End Sub
 
-    Friend Sub Load_Density_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Density_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 8)
     End Sub
 
-    Friend Sub Load_Diameter_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Diameter_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 10)
     End Sub
 
-    Friend Sub Load_Power_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Power_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 9)
     End Sub
 
-    Friend Sub Load_HeatRate_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_HeatRate_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 25)
     End Sub
 
-    Friend Sub Load_Enthalpy_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Enthalpy_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 21)
     End Sub
 
-    Friend Sub Load_HeatFlux_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_HeatFlux_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 14)
     End Sub
 
-    Friend Sub Load_Length_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Length_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 0)
     End Sub
 
-    Friend Sub Load_Inertia_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Inertia_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 32)
     End Sub
 
-    Friend Sub Load_MassFlowRate_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_MassFlowRate_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 5)
     End Sub
 
-    Friend Sub Load_Monetary_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Monetary_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 20)
     End Sub
 
@@ -248,10 +248,10 @@ Partial Module Units_Mod
     ''' With PercentOnly set, only entries whose internal name is "Percent" are added. Index 0 is
     ''' then selected, so family 22 must hold at least one such entry.
     ''' </summary>
-    Friend Sub Load_Percent_Units(ByRef Combo As SelteVel, Optional ByRef PercentOnly As Boolean = False)
+    Friend Sub Load_Percent_Units(ByRef Combo As UnitComboBox, Optional ByRef PercentOnly As Boolean = False)
         'Load percent units into combo, included string unit percents and also % as shown with combo
         If PercentOnly Then
-            Dim LocalCombo As SelteVel = Combo
+            Dim LocalCombo As UnitComboBox = Combo
             LocalCombo.BindStart()
 
             For ItemIndex As Integer = 1 To UnitFamily(22).NumUnits
@@ -316,116 +316,116 @@ Partial Module Units_Mod
         End If
     End Function
 
-    Friend Sub Load_Pressure_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Pressure_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 6)
     End Sub
 
-    Friend Sub Load_PressureDifferential_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_PressureDifferential_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 11)
     End Sub
 
-    Public Sub Load_PressureGradient_Units(ByRef Combo As SelteVel)
+    Public Sub Load_PressureGradient_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 13)
     End Sub
 
-    Friend Sub Load_Resistance_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Resistance_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 18)
     End Sub
 
-    Friend Sub Load_SpecificHeat_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_SpecificHeat_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 16)
     End Sub
 
-    Friend Sub Load_Temperature_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Temperature_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 7)
     End Sub
 
-    Public Sub Load_TemperatureDiff_Units(ByRef Combo As SelteVel)
+    Public Sub Load_TemperatureDiff_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 26)
     End Sub
-    Public Sub Load_ThermalResistance_Units(ByRef Combo As SelteVel)
+    Public Sub Load_ThermalResistance_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 23)
     End Sub
-    Public Sub Load_Velocity_Units(ByRef Combo As SelteVel)
+    Public Sub Load_Velocity_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 3)
     End Sub
 
-    Friend Sub Load_Torque_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Torque_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 33)
     End Sub
 
-    Friend Sub Load_PowerPerLength_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_PowerPerLength_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 43)
     End Sub
 
-    Friend Sub Load_Sound_PowerLevel_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Sound_PowerLevel_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 44)
     End Sub
 
-    Friend Sub Load_Viscosity_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Viscosity_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 19)
     End Sub
 
-    Friend Sub Load_Volume_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Volume_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 2)
     End Sub
 
-    Friend Sub Load_VolumetricFlowRate_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_VolumetricFlowRate_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 4)
     End Sub
 
-    Friend Sub Load_PressureAbsolute_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_PressureAbsolute_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 12)
     End Sub
 
-    Friend Sub Load_Time_Inverse_Units(ByVal Combo As SelteVel)
+    Friend Sub Load_Time_Inverse_Units(ByVal Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 39)
     End Sub
 
-    Friend Sub Load_SEC_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_SEC_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 38)
     End Sub
-    Friend Sub Load_Time_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Time_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 24)
     End Sub
 
-    Friend Sub Load_Time_Long_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Time_Long_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 35)
     End Sub
 
-    Friend Sub Load_WeightPerLength_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_WeightPerLength_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 27)
     End Sub
 
-    Friend Sub Load_Energy_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Energy_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 29)
     End Sub
 
-    Friend Sub Load_Mass_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Mass_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 28)
     End Sub
 
-    Friend Sub Load_HeadGradient_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_HeadGradient_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 30)
     End Sub
 
-    Friend Sub Load_Force_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Force_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 36)
     End Sub
 
-    Friend Sub Load_Acceleration_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Acceleration_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 41)
     End Sub
 
-    Friend Sub Load_Linear_Spring_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Linear_Spring_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 42)
     End Sub
 
-    Friend Sub Load_Cv_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Cv_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 31)
     End Sub
 
-    Friend Sub Load_Kv_Units(ByRef Combo As SelteVel)
+    Friend Sub Load_Kv_Units(ByRef Combo As UnitComboBox)
         LoadUnitsInCombo(Combo, 40)
     End Sub
 
@@ -483,7 +483,7 @@ Partial Module Units_Mod
     ''' Only families 0 to 44 are loaded. Each item carries the display name, the internal name and
     ''' the unit index. Only units marked UnitCurrentlyAvailable are added.
     ''' </summary>
-    Friend Sub LoadUnitsInCombo(ByRef LocalCombo As SelteVel, ByRef UnitType As Integer)
+    Friend Sub LoadUnitsInCombo(ByRef LocalCombo As UnitComboBox, ByRef UnitType As Integer)
         'Returns all units in specific family except custom or not in use units
         If EXE_Mode Then On Error Resume Next
         Dim FoundIndex As Integer

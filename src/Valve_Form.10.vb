@@ -6,7 +6,7 @@ Partial Friend Class Valve_Form
     Implements iSpecWinOptimization
     Implements iFillingDraining
 
-    Private WithEvents CMB_MultiplierDiameterUnits As CodeBase.SelteVel
+    Private WithEvents CMB_MultiplierDiameterUnits As CodeBase.UnitComboBox
 
     ''' <summary>
     ''' Lays out the optional-loss panel for Mode 1, 2 or 3. Every optional control is hidden first,

@@ -15,7 +15,7 @@ Partial Class Valve_Form
     Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
     Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As SelteVel
+    Public WithEvents CMB_EventValueUnits_SecondEvent As UnitComboBox
     Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label

@@ -89,17 +89,17 @@ Partial Friend Class Valve_Form
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents LBL_ElevationOut As System.Windows.Forms.Label
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_IDUnits As SelteVel
+    Public WithEvents CMB_IDUnits As UnitComboBox
     Public WithEvents TXT_ID As System.Windows.Forms.TextBox
     Public WithEvents TXT_FD As System.Windows.Forms.TextBox
     Public WithEvents TXT_FL As System.Windows.Forms.TextBox
     Public WithEvents TXT_xt As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As UnitComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents TXT_PctOpen As System.Windows.Forms.TextBox
     Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label

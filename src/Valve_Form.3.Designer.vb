@@ -5,10 +5,10 @@ Partial Friend Class Valve_Form
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As SelteVel
+    Public WithEvents CMB_InitialPressureUnits As UnitComboBox
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_InitialTemperatureUnits As SelteVel
+    Public WithEvents CMB_InitialTemperatureUnits As UnitComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
@@ -23,7 +23,7 @@ Partial Friend Class Valve_Form
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents CHK_GroveFlexFlo As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_GroveFlexFloUnits As SelteVel
+    Public WithEvents CMB_GroveFlexFloUnits As UnitComboBox
     Public WithEvents LBL_GroveFlexFlo As System.Windows.Forms.Label
     Public WithEvents FRM_GroveFlexFlo As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel

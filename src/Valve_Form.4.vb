@@ -12,9 +12,9 @@ Partial Friend Class Valve_Form
     Public WithEvents LBL_CharDataSource As Label
     Public WithEvents FRM_FillingDrainingVentProperties As GroupBox
     Public WithEvents TXT_FillingDrainingGasTemperature As TextBox
-    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As SelteVel
+    Public WithEvents CMB_FillingDrainingGasTemperatureUnits As UnitComboBox
     Public WithEvents TXT_FillingDrainingGasCdA As TextBox
-    Public WithEvents CMB_FillingDrainingGasCdAUnits As SelteVel
+    Public WithEvents CMB_FillingDrainingGasCdAUnits As UnitComboBox
 
     Private Property IsLoadingUnits As Boolean
 
@@ -126,7 +126,7 @@ Partial Friend Class Valve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return MyClass.CMB_ElevationUnits
         End Get
@@ -138,13 +138,13 @@ Partial Friend Class Valve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return MyClass.CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return MyClass.CMB_InitialTemperatureUnits
         End Get
@@ -307,7 +307,7 @@ Partial Friend Class Valve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As SelteVel Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As UnitComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return MyClass.CMB_UserBaseAreaUnits
         End Get
@@ -427,11 +427,11 @@ Partial Friend Class Valve_Form
     ''' The setter replaces only the field reference. The combo box placed on the form stays where
     ''' it is, and a new combo is not displayed until it is added to a container.
     ''' </summary>
-    Public Property cCMB_MultiplierDiameterUnits As SelteVel Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits As UnitComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return MyClass.CMB_MultiplierDiameterUnits
         End Get
-        Set(value As SelteVel)
+        Set(value As UnitComboBox)
             MyClass.CMB_MultiplierDiameterUnits = value
         End Set
     End Property
@@ -592,7 +592,7 @@ Partial Friend Class Valve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent As SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent As UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return MyClass.CMB_EventValueUnits_FirstEvent
         End Get

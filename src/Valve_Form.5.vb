@@ -106,7 +106,7 @@ Partial Friend Class Valve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As Global.CodeBase.SelteVel Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As Global.CodeBase.UnitComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get
@@ -302,7 +302,7 @@ Partial Friend Class Valve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits() As Global.CodeBase.SelteVel Implements iFillingDraining.cCMB_FillingDrainingGasCdAUnits
+    Public ReadOnly Property cCMB_FillingDrainingGasCdAUnits() As Global.CodeBase.UnitComboBox Implements iFillingDraining.cCMB_FillingDrainingGasCdAUnits
         Get
             Return CMB_FillingDrainingGasCdAUnits
         End Get
@@ -314,7 +314,7 @@ Partial Friend Class Valve_Form
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits() As Global.CodeBase.SelteVel Implements iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
+    Public ReadOnly Property cCMB_FillingDrainingGasTemperatureUnits() As Global.CodeBase.UnitComboBox Implements iFillingDraining.cCMB_FillingDrainingGasTemperatureUnits
         Get
             Return CMB_FillingDrainingGasTemperatureUnits
         End Get

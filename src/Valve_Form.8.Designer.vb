@@ -25,7 +25,7 @@ Partial Class Valve_Form
     Public WithEvents CMB_AutofillGrid As RENVEVIAComboBox
     Public WithEvents BTN_AutofillGrid As System.Windows.Forms.Button
     Public WithEvents TXT_CheckOpenPct As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowAreaUnits As SelteVel
+    Public WithEvents CMB_FlowAreaUnits As UnitComboBox
     Public WithEvents GRD_PctOpen As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_OpenPctOptionalData As System.Windows.Forms.Label
     Public WithEvents LBL_Autofill As System.Windows.Forms.Label
@@ -34,7 +34,7 @@ Partial Class Valve_Form
     Friend WithEvents PNL_LeftControls As System.Windows.Forms.Panel
     Friend WithEvents LBL_LeftPanelDockGap2 As System.Windows.Forms.Label
     Friend WithEvents LBL_LeftPanelDockGap1 As System.Windows.Forms.Label
-    Friend WithEvents CMB_LengthUnits As SelteVel
+    Friend WithEvents CMB_LengthUnits As UnitComboBox
     Friend WithEvents TXT_AdjustedLengthVal As System.Windows.Forms.TextBox
     Friend WithEvents TXT_LengthVal As System.Windows.Forms.TextBox
     Friend WithEvents LBL_AdjustedLengthVal As System.Windows.Forms.Label

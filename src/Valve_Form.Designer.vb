@@ -6,7 +6,7 @@ Partial Class Valve_Form
   Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
   Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
   Public WithEvents TAB_Curve As RENVEVIATab
-  Public WithEvents CMB_UserBaseAreaUnits As SelteVel
+  Public WithEvents CMB_UserBaseAreaUnits As UnitComboBox
   Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
   Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
   Public WithEvents CMB_GenericValves As RENVEVIAComboBox
@@ -19,8 +19,8 @@ Partial Class Valve_Form
   Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
   Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
   Public WithEvents TXT_BackTemperature As System.Windows.Forms.TextBox
-  Public WithEvents CMB_BackTemperatureUnits As SelteVel
-  Public WithEvents CMB_BackPressureUnits As SelteVel
+  Public WithEvents CMB_BackTemperatureUnits As UnitComboBox
+  Public WithEvents CMB_BackPressureUnits As UnitComboBox
   Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
   Public WithEvents OPT_BackPressureType_Pressure As System.Windows.Forms.RadioButton
   Public WithEvents OPT_BackPressureType_Head As System.Windows.Forms.RadioButton
@@ -42,7 +42,7 @@ Partial Class Valve_Form
   Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
   Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
   Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
-  Public WithEvents CMB_EventValueUnits_FirstEvent As SelteVel
+  Public WithEvents CMB_EventValueUnits_FirstEvent As UnitComboBox
   Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
   Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
   Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox

@@ -34,7 +34,7 @@ Partial Friend Class Valve_Form
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GRA_Curve As RENVEVIAGraph
-    Friend WithEvents CMB_RedPortUnits As SelteVel
+    Friend WithEvents CMB_RedPortUnits As UnitComboBox
     Friend WithEvents CMB_RedPortType As RENVEVIAComboBox
     Friend WithEvents LBL_RedPortType As System.Windows.Forms.Label
     Friend WithEvents LBL_OutletAngle As System.Windows.Forms.Label

@@ -51,7 +51,7 @@ Partial Class Venturi_Form
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As Timer
     Public WithEvents TXT_Elevation As TextBox
-    Public WithEvents CMB_ElevationUnits As SelteVel
+    Public WithEvents CMB_ElevationUnits As UnitComboBox
     Public WithEvents TXT_ElevationOut As TextBox
     Public WithEvents CHK_ElevationSame As CheckBox
     Public WithEvents LBL_ElevationIn As Label
@@ -71,14 +71,14 @@ Partial Class Venturi_Form
     Public WithEvents TXT_JctNumber As TextBox
     Public WithEvents CMB_CustomList As RENVEVIAComboBox
     Public WithEvents TXT_RestrictedArea As TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As SelteVel
+    Public WithEvents CMB_RestrictedAreaUnits As UnitComboBox
     Public WithEvents FRM_RestrictedArea As GroupBox
-    Public WithEvents CMB_UserBaseAreaUnits As SelteVel
+    Public WithEvents CMB_UserBaseAreaUnits As UnitComboBox
     Public WithEvents TXT_UserBaseArea As TextBox
     Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
     Public WithEvents FRM_BaseAreaType As GroupBox
     Public WithEvents TXT_FlowArea As TextBox
-    Public WithEvents CMB_FlowAreaUnits As SelteVel
+    Public WithEvents CMB_FlowAreaUnits As UnitComboBox
     Public WithEvents LBL_AreaRatioUpstream As Label
     Public WithEvents LBL_AreaRatioUpstreamHeader As Label
     Public WithEvents LBL_FlowArea As Label

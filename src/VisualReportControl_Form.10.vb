@@ -586,7 +586,7 @@ Partial Friend Class VisualReportControl_Form
     ''' <summary>
     ''' A UnitType of -1 means the parameter has no units; the combo is left untouched.
     ''' </summary>
-    Public Sub LoadPipeTransientGraphComboBox(ByRef Combo As SelteVel, Index As Integer, Units As String)
+    Public Sub LoadPipeTransientGraphComboBox(ByRef Combo As UnitComboBox, Index As Integer, Units As String)
         Dim change As Boolean
         Try
             If PipeTransOutputParams(Index).UnitType = -1 Then

@@ -108,7 +108,7 @@ Partial Friend Class VisualReportControl_Form
             End If
         End If
     End Sub
-    Private Sub Grid_Results_Clicked(ByVal GRD As DradaVan, ByVal Row As Integer, ByVal Col As Integer)
+    Private Sub Grid_Results_Clicked(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer, ByVal Col As Integer)
         If Col = GRDDisplayColumns.CheckSelect Then
             ' RowData "0" marks a group header; any other value is a parameter row.
             Dim RowType As String = GRD.RowData(Row)
@@ -171,7 +171,7 @@ Partial Friend Class VisualReportControl_Form
             End Select
         End If
     End Sub
-    Private Function GetGroupHeaderRowFromChildRow(ByVal GRD As DradaVan, ByVal ChildRow As Integer) As Integer
+    Private Function GetGroupHeaderRowFromChildRow(ByVal GRD As RENVEVIAGrid, ByVal ChildRow As Integer) As Integer
         ' Scans upward for the nearest "0" row. If none is found the function returns the Integer
         ' default 0, so every parameter row is expected to sit below a header.
         For Ndx As Integer = ChildRow - 1 To 0 Step -1
@@ -180,7 +180,7 @@ Partial Friend Class VisualReportControl_Form
             End If
         Next
     End Function
-    Private Sub SetGroupHeaderCheckBox(ByVal GRD As DradaVan, ByVal GroupHeaderRow As Integer)
+    Private Sub SetGroupHeaderCheckBox(ByVal GRD As RENVEVIAGrid, ByVal GroupHeaderRow As Integer)
         Dim AllChecked As Boolean = True
         Dim AnyChecked As Boolean = False
         ' Same end-of-grid guard as in Grid_Results_Clicked: the loop exits at Rows, before
@@ -211,7 +211,7 @@ Partial Friend Class VisualReportControl_Form
 #End Region
 
 #Region "Output Tab Control Fun"
-    Private Function GetIndividualParamObjFromRowData(ByVal GRD As DradaVan, ByVal Row As Integer) As OutputParameter
+    Private Function GetIndividualParamObjFromRowData(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer) As OutputParameter
         Dim ParamGroup As OutputParamGroupEnum = GetParamGroupEnumFromRowData(GRD, Row)
         Dim ParamObj As OutputParameter
         If OPT_FilterParams_OutputControl.Checked Then
@@ -315,7 +315,7 @@ Partial Friend Class VisualReportControl_Form
             End Select
         End With
     End Function
-    Private Function GetParamGroupEnumFromRowData(ByVal GRD As DradaVan, ByVal Row As Integer) As Integer
+    Private Function GetParamGroupEnumFromRowData(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer) As Integer
         Dim RowData As String = GRD.RowData(Row)
         ' Parameter rows hold "group|index" as RowData, and group headers hold "0". Anything that
         ' does not split into exactly two fields returns Nothing, which as an Integer is 0, so a
@@ -328,7 +328,7 @@ Partial Friend Class VisualReportControl_Form
         Return TmpString(0)
 
     End Function
-    Private Function GetParamIDFromRowData(ByVal GRD As DradaVan, ByVal Row As Integer) As Integer
+    Private Function GetParamIDFromRowData(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer) As Integer
         Dim RowData As String = GRD.RowData(Row)
         Dim TmpString() As String = RowData.Split("|")
         If TmpString.Length <> 2 Then
@@ -336,7 +336,7 @@ Partial Friend Class VisualReportControl_Form
         End If
         Return TmpString(1)
     End Function
-    Private Function GetOutputDataDisplayOrderIndexFromRowData(ByVal GRD As DradaVan, ByVal Row As Integer) As Integer
+    Private Function GetOutputDataDisplayOrderIndexFromRowData(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer) As Integer
         Dim RowData As String = GRD.RowData(Row)
         Dim TmpString() As String = RowData.Split("|")
         If TmpString.Length <> 2 Then

@@ -25,7 +25,7 @@ Partial Class VisualReportControl_Form
     Public WithEvents FRM_Parameters As System.Windows.Forms.GroupBox
     Public WithEvents CHK_Absolute As System.Windows.Forms.CheckBox
     Public WithEvents BTN_SetColors As System.Windows.Forms.Button
-    Public WithEvents CMB_Units As SelteVel
+    Public WithEvents CMB_Units As UnitComboBox
     Public WithEvents CMB_Parameter As RENVEVIAComboBox
     Public WithEvents BTN_AddColor As System.Windows.Forms.Button
     Public WithEvents FRM_ColorValue As System.Windows.Forms.GroupBox

@@ -47,8 +47,8 @@ Partial Class VisualReportControl_Form
     Public WithEvents BTN_ResetBackColor As System.Windows.Forms.Button
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Friend WithEvents BTN_SameAsParent As AFTButtonSplit
-    Friend WithEvents GRD_JctResults As DradaVan
-    Friend WithEvents GRD_PipeResults As DradaVan
+    Friend WithEvents GRD_JctResults As RENVEVIAGrid
+    Friend WithEvents GRD_PipeResults As RENVEVIAGrid
     ''' <summary>
     ''' The unqualified Panel and RadioButton types resolve through an import of
     ''' System.Windows.Forms.

@@ -429,7 +429,7 @@ Partial Class VisualReportControl_Form
         SetGroupHeaderCheckBox(GRD_JctResults, GetGroupHeaderRowFromChildRow(GRD_JctResults, GRD_JctResults.Rows - 1))
     End Sub
 
-    Private Sub Initialize_GRD_Results(ByVal GRD As DradaVan)
+    Private Sub Initialize_GRD_Results(ByVal GRD As RENVEVIAGrid)
         With GRD
             ' The grid starts at zero rows with no fixed rows or columns, so Rows - 1 is always
             ' the row just added.

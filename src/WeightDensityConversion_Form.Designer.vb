@@ -24,12 +24,12 @@ Partial Class WeightDensityConversion_Form
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Convert As System.Windows.Forms.Button
     Public WithEvents TXT_MaterialDensity As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DensityUnits As SelteVel
+    Public WithEvents CMB_DensityUnits As UnitComboBox
     Public WithEvents TXT_ID As System.Windows.Forms.TextBox
     Public WithEvents TXT_OD As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DiameterUnits As SelteVel
+    Public WithEvents CMB_DiameterUnits As UnitComboBox
     Public WithEvents TXT_UnitWeight As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UnitWeightUnits As SelteVel
+    Public WithEvents CMB_UnitWeightUnits As UnitComboBox
     Public WithEvents LBL_Info As System.Windows.Forms.Label
     Public WithEvents LBL_Density As System.Windows.Forms.Label
     Public WithEvents LBL_UnitWeight As System.Windows.Forms.Label
@@ -47,12 +47,12 @@ Partial Class WeightDensityConversion_Form
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_Convert = New System.Windows.Forms.Button()
         Me.TXT_MaterialDensity = New System.Windows.Forms.TextBox()
-        Me.CMB_DensityUnits = New CodeBase.SelteVel()
+        Me.CMB_DensityUnits = New CodeBase.UnitComboBox()
         Me.TXT_ID = New System.Windows.Forms.TextBox()
         Me.TXT_OD = New System.Windows.Forms.TextBox()
-        Me.CMB_DiameterUnits = New CodeBase.SelteVel()
+        Me.CMB_DiameterUnits = New CodeBase.UnitComboBox()
         Me.TXT_UnitWeight = New System.Windows.Forms.TextBox()
-        Me.CMB_UnitWeightUnits = New CodeBase.SelteVel()
+        Me.CMB_UnitWeightUnits = New CodeBase.UnitComboBox()
         Me.LBL_Info = New System.Windows.Forms.Label()
         Me.LBL_Density = New System.Windows.Forms.Label()
         Me.LBL_UnitWeight = New System.Windows.Forms.Label()

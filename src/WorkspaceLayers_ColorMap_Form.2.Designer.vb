@@ -19,7 +19,7 @@ Partial Class WorkspaceLayers_ColorMap_Form
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents GrpBoxAutoColorMap As System.Windows.Forms.GroupBox
     Public WithEvents CHK_Absolute As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Units As SelteVel
+    Public WithEvents CMB_Units As UnitComboBox
     Public WithEvents LBL_Units As System.Windows.Forms.Label
     Public WithEvents GRD_ColorMap As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_MapOptions As System.Windows.Forms.GroupBox

@@ -345,7 +345,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         End Select
     End Sub
 
-    Private Sub Initialize_GRD_Results(ByVal GRD As DradaVan)
+    Private Sub Initialize_GRD_Results(ByVal GRD As RENVEVIAGrid)
         With GRD
             .Clear()
 
@@ -546,7 +546,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     ''' <summary>
     ''' This walks upward from the row above ChildRow to the nearest group header.
     ''' </summary>
-    Private Function GetGroupHeaderRowFromChildRow(ByVal GRD As DradaVan, ByVal ChildRow As Integer) As Integer
+    Private Function GetGroupHeaderRowFromChildRow(ByVal GRD As RENVEVIAGrid, ByVal ChildRow As Integer) As Integer
 
         Dim RowCount As Integer
 

@@ -18,7 +18,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Friend WithEvents lbl_ParameterUnits As Label
     Friend WithEvents CMB_AnimParameter As RENVEVIAComboBox
     Friend WithEvents LBL_Parameter As Label
-    Friend WithEvents CMB_ParameterUnits As SelteVel
+    Friend WithEvents CMB_ParameterUnits As UnitComboBox
     Friend WithEvents FRM_Data As GroupBox
     Friend WithEvents OPT_DataType_Minimum As RadioButton
     Friend WithEvents OPT_DataType_Maximum As RadioButton
@@ -36,7 +36,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
     Friend WithEvents Label2 As Label
     Friend WithEvents LBL_SelectedParam As Label
-    Friend WithEvents GRD_AvailableParameters As DradaVan
+    Friend WithEvents GRD_AvailableParameters As RENVEVIAGrid
 
     ''' <summary>
     ''' These Integer fields start at 0 until something assigns them.

@@ -43,7 +43,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
     Public WithEvents BTN_BackColor As System.Windows.Forms.Button
     Friend WithEvents LBL_BackColor As System.Windows.Forms.Label
     Public WithEvents BTN_ResetBackColor As System.Windows.Forms.Button
-    Friend WithEvents GRD_AvailableParameters As CodeBase.DradaVan
+    Friend WithEvents GRD_AvailableParameters As CodeBase.RENVEVIAGrid
     Public WithEvents FRM_ShowPipeResults As System.Windows.Forms.Panel
     Public WithEvents OPT_CollapsePipeResults As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowAllPipeResults As System.Windows.Forms.RadioButton

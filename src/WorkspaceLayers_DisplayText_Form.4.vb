@@ -249,7 +249,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
 
     End Sub
 
-    Private Sub Initialize_GRD_Results(ByVal GRD As DradaVan)
+    Private Sub Initialize_GRD_Results(ByVal GRD As RENVEVIAGrid)
         With GRD
             .Clear()
             .AllowEditing = True
@@ -355,7 +355,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
     End Sub
 
 
-    Private Function GetGroupHeaderRowFromChildRow(ByVal GRD As DradaVan, ByVal ChildRow As Integer) As Integer
+    Private Function GetGroupHeaderRowFromChildRow(ByVal GRD As RENVEVIAGrid, ByVal ChildRow As Integer) As Integer
         Dim i As Integer = ChildRow - 1
         ' Walks up from the row above ChildRow until it reaches a header row, whose RowData is
         ' "0". A header must exist above ChildRow, or the index runs below zero.
@@ -365,7 +365,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         Return i
     End Function
 
-    Private Sub SetGroupHeaderCheckBox(ByVal GRD As DradaVan, ByVal GroupHeaderRow As Integer)
+    Private Sub SetGroupHeaderCheckBox(ByVal GRD As RENVEVIAGrid, ByVal GroupHeaderRow As Integer)
         Dim AllChecked As Boolean = True
         Dim OneChecked As Boolean = False
         ' The loop runs to GRD.Rows inclusive so that the last group still ends. The i = GRD.Rows
@@ -391,7 +391,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
             GRD.SetCellCheck(GroupHeaderRow, 0, C1.Win.C1FlexGrid.CheckEnum.TSUnchecked)
         End If
     End Sub
-    Private Function GetIndividualParamObjFromRowData(ByVal GRD As DradaVan, ByVal Row As Integer) As OutputParameter
+    Private Function GetIndividualParamObjFromRowData(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer) As OutputParameter
 
         Dim GroupEnum As OutputParamGroupEnum = GetParamGroupEnumFromRowData(GRD, Row)
 
@@ -404,7 +404,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         Return ParamObj
     End Function
 
-    Private Function GetParamGroupEnumFromRowData(ByVal GRD As DradaVan, ByVal Row As Integer) As Integer
+    Private Function GetParamGroupEnumFromRowData(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer) As Integer
         Dim RowDataStr As String = GRD.RowData(Row)
         Dim RowDataArray() As String = RowDataStr.Split("|"c)
         ' Header rows hold "0", which splits into one part. For these and any other malformed
@@ -413,7 +413,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         Return CInt(RowDataArray(0))
 
     End Function
-    Private Function GetParamIDFromRowData(ByVal GRD As DradaVan, ByVal Row As Integer) As Integer
+    Private Function GetParamIDFromRowData(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer) As Integer
         Dim RowDataStr As String = GRD.RowData(Row)
         Dim RowDataArray() As String = RowDataStr.Split("|"c)
         ' As with the group, a header or malformed row gives 0.
@@ -441,7 +441,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
     ''' <summary>
     ''' Reads the same second field as GetParamIDFromRowData, so the result keeps its sign.
     ''' </summary>
-    Private Function GetOutputDataDisplayOrderIndexFromRowData(ByVal GRD As DradaVan, ByVal Row As Integer) As Integer
+    Private Function GetOutputDataDisplayOrderIndexFromRowData(ByVal GRD As RENVEVIAGrid, ByVal Row As Integer) As Integer
         Dim RowDataStr As String = GRD.RowData(Row)
         Dim RowDataArray() As String = RowDataStr.Split("|"c)
         If RowDataArray.Length <> 2 Then Return Nothing
@@ -557,7 +557,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
 
     Private Sub GRD_PipeResults_BeforeEdit(ByVal sender As Object, _
                              ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AvailableParameters.BeforeEdit
-        Dim Grid As DradaVan = CType(sender, DradaVan)
+        Dim Grid As RENVEVIAGrid = CType(sender, RENVEVIAGrid)
 
         'if a units column, allow edits
         If e.Col = 2 Then

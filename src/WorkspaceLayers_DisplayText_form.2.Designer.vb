@@ -21,7 +21,7 @@ Partial Class WorkspaceLayers_DisplayText_Form
     Public WithEvents FRM_Parameters As GroupBox
     Public WithEvents CHK_Absolute As CheckBox
     Public WithEvents BTN_SetColors As Button
-    Public WithEvents CMB_Units As SelteVel
+    Public WithEvents CMB_Units As UnitComboBox
     Public WithEvents CMB_Parameter As RENVEVIAComboBox
     Public WithEvents BTN_AddColor As Button
     Public WithEvents FRM_ColorValue As GroupBox

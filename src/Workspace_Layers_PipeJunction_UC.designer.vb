@@ -88,7 +88,7 @@ Partial Class Workspace_Layers_PipeJunction_UC
         Me.LBL_MaxThickness = New System.Windows.Forms.Label()
         Me.LBL_MinThickness = New System.Windows.Forms.Label()
         Me.LBL_Thickness = New System.Windows.Forms.Label()
-        Me.CMB_ThicknessUnits = New CodeBase.SelteVel()
+        Me.CMB_ThicknessUnits = New CodeBase.UnitComboBox()
         Me.LBL_Minimum = New System.Windows.Forms.Label()
         Me.LBL_Maximum = New System.Windows.Forms.Label()
         Me.LBL_Diameter = New System.Windows.Forms.Label()

@@ -33,7 +33,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
     Friend WithEvents LBL_Maximum As System.Windows.Forms.Label
     Friend WithEvents LBL_Minimum As System.Windows.Forms.Label
     Friend WithEvents LBL_Diameter As System.Windows.Forms.Label
-    Friend WithEvents CMB_ThicknessUnits As SelteVel
+    Friend WithEvents CMB_ThicknessUnits As UnitComboBox
     Friend WithEvents CHK_VariedPipeThickness As System.Windows.Forms.CheckBox
     Friend WithEvents IMG_PipeThicknessVarianceHelp As System.Windows.Forms.PictureBox
     Friend WithEvents CHK_CustomVariance As System.Windows.Forms.CheckBox

@@ -630,7 +630,7 @@ Partial Module Workspace_Mod
         End If
 
 
-        Vw.DradaVanLineColor = Settings.GridColor
+        Vw.RENVEVIAGridLineColor = Settings.GridColor
         Vw.Font = Settings.WkspFont
 
         If Settings.ShowGrid = False Then

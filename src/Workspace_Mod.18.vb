@@ -27,7 +27,7 @@ Partial Module Workspace_Mod
         Dim ColHeading As String
         Dim IsColumnFound As Boolean
         Dim ColNum As Integer
-        Dim OptGrid As DradaVan
+        Dim OptGrid As RENVEVIAGrid
         Dim ColHeadingStr As String
         Dim ValueStr As Object
         Dim DisplayColNum As Integer
@@ -630,7 +630,7 @@ Partial Module Workspace_Mod
         ' The grid object is always left visible. Hiding is done only by setting the grid style to
         ' None.
         FORMWorkspace.DiagramWS.Grid.Visible = True
-        FORMWorkspace.DiagramWS.DradaVanLineColor = ComponentData.WorkspacePref.GridColor
+        FORMWorkspace.DiagramWS.RENVEVIAGridLineColor = ComponentData.WorkspacePref.GridColor
         If State = True Then
             ' A line style of -1 means no style has been chosen yet. Line style is then stored and
             ' applied as the default.
@@ -651,7 +651,7 @@ Partial Module Workspace_Mod
             If ComponentData.WorkspacePref.GridSizeIndex <= 0 Then ComponentData.WorkspacePref.GridSizeIndex = 2
         End If
         'do same for VR workspace
-        FORMVisual.DiagramVR.DradaVanLineColor = FORMWorkspace.DiagramWS.DradaVanLineColor
+        FORMVisual.DiagramVR.RENVEVIAGridLineColor = FORMWorkspace.DiagramWS.RENVEVIAGridLineColor
         FORMVisual.DiagramVR.GridStyle = FORMWorkspace.DiagramWS.GridStyle
         FORMVisual.DiagramVR.GridCellSize = FORMWorkspace.DiagramWS.GridCellSize
         FORMVisual.DiagramVR.GridCellSizeHeight = FORMWorkspace.DiagramWS.GridCellSizeHeight

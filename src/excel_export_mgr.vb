@@ -59,7 +59,7 @@ Partial Class ExcelExportManager
 	''' Derives the export type from the clicked cell, then the object type from the grid name or
 	''' tag, then the parameter, its text and its units. ObjectType is read as well as written.
 	''' </summary>
-	Friend Sub GetInfoFromGridClick(ByRef QuickGrid As DradaVan, ByRef ExportType As ExportTypeEnum, _
+	Friend Sub GetInfoFromGridClick(ByRef QuickGrid As RENVEVIAGrid, ByRef ExportType As ExportTypeEnum, _
 										ByRef ObjectType As objtypesEnum, ByRef ObjectIndex As Integer, _
 										ByRef ParameterIDSelected As Integer, ByRef ParameterTextSelected As String, ByRef UnitsSelected As String)
 
@@ -207,7 +207,7 @@ AllInfoFound:
 
 	End Sub
 
-	Private Sub GetParameterIDAndTextAndUnitsText(ByRef QuickGrid As DradaVan, ByRef ObjectType As objtypesEnum, ByRef ParameterIDReturned As Integer, ByRef ParameterTextReturned As String, ByRef UnitsReturned As String)
+	Private Sub GetParameterIDAndTextAndUnitsText(ByRef QuickGrid As RENVEVIAGrid, ByRef ObjectType As objtypesEnum, ByRef ParameterIDReturned As Integer, ByRef ParameterTextReturned As String, ByRef UnitsReturned As String)
 
 		Dim GridInfo() As ComponentData.OutputDisplayStruct = Nothing
 		Dim Params() As OutputParameter = Nothing
@@ -437,7 +437,7 @@ CellInfoFound:
 	End Sub
 
 	'Ask what to do if item being sent to the Excel Export Manager already exists
-	Friend Sub ForExistingItemsAsk(ByRef FormExcelExportManager As ExcelExportManager_Form, ByRef QuickGrid As DradaVan, ByRef LocalExportItemID As List(Of Integer))
+	Friend Sub ForExistingItemsAsk(ByRef FormExcelExportManager As ExcelExportManager_Form, ByRef QuickGrid As RENVEVIAGrid, ByRef LocalExportItemID As List(Of Integer))
 
 		' The ForExistingItems setting decides between adding, selecting the existing item, or
 		' asking the user.

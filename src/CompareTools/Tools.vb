@@ -67,7 +67,7 @@ Public Module Tools
 
                     For Each subC As Control In C.Controls
                         ExportLog.Add($"Processing Child Control: {subC.Name}")
-                        If TypeOf subC Is DradaVan = False AndAlso TypeOf subC Is System.Windows.Forms.ListBox = False AndAlso TypeOf subC Is TreeList = False Then
+                        If TypeOf subC Is RENVEVIAGrid = False AndAlso TypeOf subC Is System.Windows.Forms.ListBox = False AndAlso TypeOf subC Is TreeList = False Then
                             ExportLog.Add($"WARNING: Child Control is unexpected type:'{subC.GetType.ToString}'. Control skipped!")
                             Continue For
                         End If

@@ -49,7 +49,7 @@ Public Class MenusTests
                     If Not TypeOf F Is VisualReportControl_Form Then Return False
                     Dim VR = CType(F, VisualReportControl_Form)
                     OutputOffered = VR.OPT_InputOutput_Output.Enabled
-                    For Each Grid As DradaVan In New DradaVan() {VR.GRD_PipeResults, VR.GRD_JctResults}
+                    For Each Grid As RENVEVIAGrid In New RENVEVIAGrid() {VR.GRD_PipeResults, VR.GRD_JctResults}
                         For Row As Integer = 0 To Grid.Rows - 1
                             If {"Name Of Pipe", "Name Of Junction", "Type Of Junction"}.Contains(Grid.TextMatrix(Row, 1)) Then
                                 Grid.SetCellCheck(Row, 0, C1.Win.C1FlexGrid.CheckEnum.TSChecked)

@@ -1,6 +1,6 @@
 Imports DevExpress.Utils.Drawing
 
-Public Class DradaVan
+Public Class RENVEVIAGrid
     Inherits C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public HaveRENVEVIADrawGrid As Boolean = False  'to allow quick switch to disable drawing for debug, must set to TRUE to enable it
     Public SupressDrawing As Boolean = False 'to allow quick switch to disable drawing on owner draw
@@ -339,7 +339,7 @@ Public Class DradaVan
     ''' Switches the grid to owner draw and picks the fixed colours from the named parent form's
     ''' preferences. Any failure falls back to the grid's BackColorFixed. It always returns True.
     ''' </summary>
-    Friend Function InitDradaVan(ByVal LocalParentFormName As String, Optional SetRENVEVIADrawOption As Boolean = True) As Boolean
+    Friend Function InitRENVEVIAGrid(ByVal LocalParentFormName As String, Optional SetRENVEVIADrawOption As Boolean = True) As Boolean
 
         'Note: Setting the DrawMode=ownerDraw disables the designer...
         BorderPen.Width = BorderWidth

@@ -3,7 +3,7 @@
 ''' name is shown. Lookups by string and the Text property use the internal name, except
 ''' RENVEVIAListSetSelectedItembyCustomName.
 ''' </summary>
-Public Class SelteVel
+Public Class UnitComboBox
 
   Inherits System.Windows.Forms.ComboBox
   Implements AFTListControl
