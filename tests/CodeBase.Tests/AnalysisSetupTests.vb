@@ -153,7 +153,7 @@ Public Class AnalysisSetupTests
         End Try
     End Sub
 
-    ' Issue 68 (Fluid.vb): the copy of the fluid section keeps a Bayer liquor project fluid (fluid
+    ' Fluid.vb: the copy of the fluid section keeps a Bayer liquor project fluid (fluid
     ' type 5) as it is, with its type and name.
     <Test>
     Public Sub FluidSectionCopyKeepsBayerLiquorFluid()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The developer API's set-value routines (issue 33, point 8): what they set reaches the fields the
+''' The developer API's set-value routines: what they set reaches the fields the
 ''' solver reads, in solver units. Tests begin behind the licence check (ProgramStart).
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
@@ -113,7 +113,7 @@ Public Class ApiSetValueTests
         RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
     End Sub
 
-    ' Issue 74: a tank's surface pressure that is refused (below zero absolute in the units given)
+    ' A tank's surface pressure that is refused (below zero absolute in the units given)
     ' leaves the tank's pressure and its units as they were, so the stored number keeps its meaning.
     <Test>
     Public Sub TankRefusedSurfacePressureKeepsItsUnits()
@@ -131,7 +131,7 @@ Public Class ApiSetValueTests
         RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
     End Sub
 
-    ' Issue 76 (Venturi.vb): a venturi's flow area set through the API before any pipe is connected
+    ' Venturi.vb: a venturi's flow area set through the API before any pipe is connected
     ' is stored, as the reply says.
     <Test>
     Public Sub VenturiFlowAreaIsStoredWithNoPipeConnected()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' A steady run from an assigned-flow junction (issue 53): J2, an assigned flow of air at 70 deg. F
+''' A steady run from an assigned-flow junction: J2, an assigned flow of air at 70 deg. F
 ''' set in its property window (JunctionWindows in JunctionWindowTests.vb opens J2's), through P1
 ''' (1000 ft of 4 in pipe, roughness 0.0018 in) into J1, assigned pressure 90 psia; Analysis > Run
 ''' from behind the licence check (SolverStart in SteadyRunTests.vb).
@@ -13,7 +13,7 @@ Public Class AssignedFlowRunTests
         NewModelClearingOutput()
     End Sub
 
-    ' Issue 53: 5 lbm/s set in the window is the pipe's flow; by hand it needs 122.5 psia static at
+    ' 5 lbm/s set in the window is the pipe's flow; by hand it needs 122.5 psia static at
     ' P1's inlet.
     <Test>
     Public Sub AssignedFlowJunctionHoldsItsFlow()

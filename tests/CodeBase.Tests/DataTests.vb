@@ -28,7 +28,7 @@ Public Class DataTests
         End Try
     End Sub
 
-    ' A1 (start-up version check): Start_Form ends the program unless the program's Major, Minor
+    ' Start-up version check: Start_Form ends the program unless the program's Major, Minor
     ' and Build equal MatLibTest.VerInfo(1..3). The program's own MatLib instance passes it.
     <Test>
     Public Sub StartUpVersionCheckPassesWithTheProgramsMatLib()
@@ -52,7 +52,7 @@ Public Class DataTests
         Return NumLines
     End Function
 
-    ' B2/B5 (parametric studies in the model file): the manager written by SaveParametricDataToStream
+    ' Parametric studies in the model file: the manager written by SaveParametricDataToStream
     ' is read back by BuildManagerFromFile with its studies, independents and dependents.
     <Test>
     Public Sub ParametricManagerRoundTripThroughModelFileSection()
@@ -83,7 +83,7 @@ Public Class DataTests
         Assert.That(Loaded.IsEquivalentTo(Saved), [Is].True, Loaded.GetMyDifferencesListRelativeTo(Saved).ToString())
     End Sub
 
-    ' C1/B5 (junction line of the model file): a new junction of a type, with common and
+    ' Junction line of the model file: a new junction of a type, with common and
     ' type-specific data, written by BuildData and read by ParseData into a new junction gives
     ' back the same line, with its design alert and cost databases (a pump's energy cost list
     ' too). The Branch has no notes (the empty-notes field). Connected pipes need
@@ -166,7 +166,7 @@ Public Class DataTests
         Return Api
     End Function
 
-    ' C2/B5 (pipe line of the model file): a pipe drawn between two junctions, written by
+    ' Pipe line of the model file: a pipe drawn between two junctions, written by
     ' BuildData and read back by ParseData, keeps every field in its place (the reader only
     ' normalises a few values, such as "None" units to blank), writes the same line from then
     ' on, and a temporary pipe (as the scenarios read into) takes its data.
@@ -189,7 +189,7 @@ Public Class DataTests
     End Sub
 
 
-    ' Issue 66 (cost libraries): a junction cost keeps the independent units it is added with, so
+    ' Cost libraries: a junction cost keeps the independent units it is added with, so
     ' the library line written for it carries them, and a scale table it names as its size table
     ' counts as used.
     <Test>
@@ -203,7 +203,7 @@ Public Class DataTests
         Assert.That(Costs.TableIsUsed("OtherTable"), [Is].False)
     End Sub
 
-    ' Issue 76 (transient events): an event value of -12 is described as -12, in the junction's
+    ' Transient events: an event value of -12 is described as -12, in the junction's
     ' event text and in the simple event's; only a lone -1, an unset marker, is taken out.
     <Test>
     Public Sub NegativeEventValueKeepsItsDigits()
@@ -212,7 +212,7 @@ Public Class DataTests
         Assert.That(New TransientEventSimple("S001", Data, "Early").GenerateString(), Does.Contain("Less Than -12 seconds"))
     End Sub
 
-    ' Issue 76 (ViscosityModel.vb): a scenario's power-law viscosity record merged over a Newtonian
+    ' ViscosityModel.vb: a scenario's power-law viscosity record merged over a Newtonian
     ' parent keeps its model number in front, so it reads back as the same model and constants.
     <Test>
     Public Sub ScenarioViscosityRecordKeepsItsModelNumber()

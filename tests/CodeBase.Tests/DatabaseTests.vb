@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The Database menu's library windows (issue 28): the Database Manager, the Library Manager,
+''' The Database menu's library windows: the Database Manager, the Library Manager,
 ''' a junction added to a library and the design notebook's list of pipe materials.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
@@ -84,7 +84,7 @@ Public Class DatabaseTests
         Assert.That(Log.Messages, [Is].Empty)
     End Sub
 
-    ' I1: Database > Library Manager opens the library browser; Close leaves the model's libraries
+    ' Database > Library Manager opens the library browser; Close leaves the model's libraries
     ' as they were, and File > New works after it.
     <Test>
     Public Sub LibraryManagerClosesAndFileNewWorksAfter()
@@ -108,7 +108,7 @@ Public Class DatabaseTests
         Assert.That(Connected().Take(2), [Is].EqualTo({"AFT INTERNAL LIBRARY", "LOCAL USER LIBRARY"}))
     End Sub
 
-    ' I3: Database > Database Manager opens over the main window with a library made with Create
+    ' Database > Database Manager opens over the main window with a library made with Create
     ' New Library; it disconnects and connects that library, lists the junctions of a source
     ' library, copies one into the new library as target, and Close keeps the connections.
     <Test>
@@ -228,7 +228,7 @@ Public Class DatabaseTests
         End Try
     End Sub
 
-    ' I2: a branch with an imposed flow and its temperature, added to the local user library (Database > Add Junction
+    ' A branch with an imposed flow and its temperature, added to the local user library (Database > Add Junction
     ' to Library), is offered again after Database > Reinitialize Libraries in another branch's
     ' window, where picking it gives that branch the same flow.
     <Test>

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The codes the solver reads are the ones the model, the fluid panel and the model file write
-''' (issue 24): fluid library source and fluid type, junction types, pipe ends, a new model's
+''' The codes the solver reads are the ones the model, the fluid panel and the model file write:
+''' fluid library source and fluid type, junction types, pipe ends, a new model's
 ''' defaults. Tests begin behind the licence check (ProgramStart).
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>

@@ -97,7 +97,7 @@ Public Class FormsTests
         Return Cancel
     End Function
 
-    ' Issue 8 (D3, E/J, L, A2): the forms whose designer code was written open without a missing
+    ' The forms whose designer code was written open without a missing
     ' resource, each created where the program creates it.
     <Test>
     Public Sub FormsWithWrittenDesignersOpen()
@@ -137,7 +137,7 @@ Public Class FormsTests
         Assert.That(Watch.Messages, [Is].Empty, "StartupControl_Form messages")
     End Sub
 
-    ' Issue 14 (D3): a valve added on the workspace opens its property form with its tabs and its
+    ' A valve added on the workspace opens its property form with its tabs and its
     ' editors showing the junction; cancelling reports Cancel_Op.
     <Test>
     Public Sub ValveFormOpensWithTabsAndEditors()
@@ -161,7 +161,7 @@ Public Class FormsTests
         Assert.That(FORMWorkspace.WorkspaceJctIndex, [Is].EqualTo(0))
     End Sub
 
-    ' D3: OK on the valve's property form writes an edited name back to the junction and the open
+    ' OK on the valve's property form writes an edited name back to the junction and the open
     ' is not cancelled.
     <Test>
     Public Sub ValveFormOkWritesNameToJunction()
@@ -178,7 +178,7 @@ Public Class FormsTests
         Assert.That(JctObj(JctIndex).Name, [Is].EqualTo("Inlet Valve"))
     End Sub
 
-    ' Issue 9 (C1): a toolbox button dropped on the workspace reaches DiagramWS_DragDrop (joined this
+    ' A toolbox button dropped on the workspace reaches DiagramWS_DragDrop (joined this
     ' year), which adds that junction type where it is dropped.
     <Test>
     Public Sub ToolboxDropOnWorkspaceAddsJunction()
@@ -194,7 +194,7 @@ Public Class FormsTests
         Assert.That(FORMWorkspace.DiagramWS.Document.Contains(JctObj(MaxJctIndex).GoJunction), [Is].True)
     End Sub
 
-    ' D3 error path: a junction type with no property form is refused with the program's message
+    ' Error path: a junction type with no property form is refused with the program's message
     ' and the open is cancelled.
     <Test>
     Public Sub JunctionTypeWithoutFormIsRefused()

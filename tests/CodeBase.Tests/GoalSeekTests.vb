@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Goal Seek and Control (issue 47) from behind the licence check, on the one-pipe air model of
+''' Goal Seek and Control from behind the licence check, on the one-pipe air model of
 ''' SteadyRunTests (J1 100 psia -> P1 1000 ft, 4 in -> J2 90 psia): Analysis > Goal Seek &amp; Control
 ''' > Use, the variable and goal entered in Analysis Setup's GSC sections, then Analysis > Run. The
 ''' GSC module's check-out is licence machinery: the test sets its flag itself, as the run tests
@@ -37,7 +37,7 @@ Public Class GoalSeekTests
         RemoveHandler Application.ThreadException, OnError
     End Sub
 
-    ' Issue 47 (3): a new variable on the assigned-pressure junction J1 reads its pressure, and its
+    ' A new variable on the assigned-pressure junction J1 reads its pressure, and its
     ' parameter list offers pressure and temperature.
     <Test>
     Public Sub NewVariableOnAssignedPressureReadsPressure()
@@ -57,7 +57,7 @@ Public Class GoalSeekTests
         Assert.That(Offered, [Is].EqualTo({"Pressure", "Temperature"}))
     End Sub
 
-    ' Issue 54 (1): with J1's pressure the variable and P1's mass flow = 2 lbm/s the goal, Run
+    ' With J1's pressure the variable and P1's mass flow = 2 lbm/s the goal, Run
     ' completes with the goal met; the Output window's GSC tables show J1 at 96.17 psia (by hand:
     ' isothermal Darcy-Weisbach with Colebrook) and P1's flow 2 lbm/s within the goal's tolerance.
     <Test>
@@ -80,7 +80,7 @@ Public Class GoalSeekTests
         Assert.That(Uncaught, [Is].Null)
     End Sub
 
-    ' Issue 68 (GSCVariable.vb): a variable on J1's temperature (70 deg. F) bounded from 50 to 150
+    ' GSCVariable.vb: a variable on J1's temperature (70 deg. F) bounded from 50 to 150
     ' deg. F gives the solver bounds in deg. R, 509.67 and 609.67. The parameter is set by its
     ' code GSC_TEMP, the one J1 reads its temperature units by.
     <Test>

@@ -5,8 +5,8 @@ Imports System.Windows.Forms
 Imports ClosedXML.Excel
 
 ''' <summary>
-''' Exchange jobs: EPANET import/export (L1/L2), GIS shapefile import (L3), Excel change import
-''' (L9) and the Excel export manager (L8/L11), run through the program's own routines behind the
+''' Exchange jobs: EPANET import/export, GIS shapefile import, Excel change import
+''' and the Excel export manager, run through the program's own routines behind the
 ''' licence check. Test files are written by the tests in a temporary folder.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
@@ -37,7 +37,7 @@ Public Class ImportExportTests
 
 #Region "Jobs"
 
-    ' L3: the GIS import reads a polyline shapefile and places one pipe per line on the
+    ' The GIS import reads a polyline shapefile and places one pipe per line on the
     ' workspace (the steps of GISMainForm's Add File and Import buttons).
     <Test>
     Public Sub GisShapefileImportPlacesItsPipes()
@@ -53,7 +53,7 @@ Public Class ImportExportTests
         Assert.That(Second.LengthTotal, [Is].EqualTo(Math.Sqrt(100 ^ 2 + 150 ^ 2)).Within(0.01))
     End Sub
 
-    ' L9: Import Excel Change Data reads the "AFT Transfer" sheet of a workbook picked in the
+    ' Import Excel Change Data reads the "AFT Transfer" sheet of a workbook picked in the
     ' open dialog and applies a confirmed change to a pipe.
     <Test>
     Public Sub ExcelChangeImportAppliesAPipeChange()
@@ -81,7 +81,7 @@ Public Class ImportExportTests
         Assert.That(Log, Has.Some.Contains("Length"))
     End Sub
 
-    ' L3 rule: a shapefile of a type the import does not handle (polygons) is refused with the
+    ' A shapefile of a type the import does not handle (polygons) is refused with the
     ' reason, and nothing of it is read.
     <Test>
     Public Sub GisImportRefusesPolygonShapefile()
@@ -94,7 +94,7 @@ Public Class ImportExportTests
         Assert.That(Wrapper.GetShapes, [Is].Empty)
     End Sub
 
-    ' L9 error path: a confirmed row naming a pipe the model does not have is listed as an error in
+    ' Error path: a confirmed row naming a pipe the model does not have is listed as an error in
     ' the change log, and the model's pipes keep their data.
     <Test>
     Public Sub ExcelChangeImportReportsMissingPipe()
@@ -123,7 +123,7 @@ Public Class ImportExportTests
         Assert.That(Target.LengthTotal, [Is].EqualTo(LengthBefore))
     End Sub
 
-    ' L1/L2: File > Import EPANET (MNU_File_ImportEPA) reads a network input file into an empty
+    ' File > Import EPANET (MNU_File_ImportEPA) reads a network input file into an empty
     ' model (its reservoir and junction become junctions joined by its pipe), and File > Export
     ' EPANET (MNU_File_ExportEPA) writes the model back out with the same pipe.
     <Test>
@@ -153,7 +153,7 @@ Public Class ImportExportTests
                     [Is].EqualTo(1000).Within(0.01), PipeRows(0))
     End Sub
 
-    ' L1: a junction line with no trailing comment keeps its default name; its demand (the last
+    ' A junction line with no trailing comment keeps its default name; its demand (the last
     ' field) does not become the name.
     <Test>
     Public Sub EpanetImportDoesNotNameAJunctionFromItsDemand()
@@ -172,7 +172,7 @@ Public Class ImportExportTests
         Assert.That(Names, Has.None.EqualTo("50"), String.Join(", ", Names))
     End Sub
 
-    ' L1: in a million-litres-per-day network an assigned flow comes in as litres per hour
+    ' In a million-litres-per-day network an assigned flow comes in as litres per hour
     ' (2.4 MLD is 100,000 liter/hr), not as a million times its value in another unit.
     <Test>
     Public Sub EpanetImportGivesAnMldFlowItsUnits()
@@ -186,7 +186,7 @@ Public Class ImportExportTests
         Assert.That(Flow.JFlowKnown.Flow, [Is].EqualTo(100000).Within(1))
     End Sub
 
-    ' L1: a D-W roughness is read in millifeet, the unit the export writes it in.
+    ' A D-W roughness is read in millifeet, the unit the export writes it in.
     <Test>
     Public Sub EpanetImportReadsAbsoluteRoughnessInMillifeet()
         ImportEpa("dw.inp", "[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  5  ;", "",
@@ -197,7 +197,7 @@ Public Class ImportExportTests
         Assert.That(PipeObj(1).Roughness * Convert_To_Feet(PipeObj(1).RoughnessUnits), [Is].EqualTo(0.00015).Within(0.000001))
     End Sub
 
-    ' L1: a pump with a head curve keeps a flow unit for its flow and takes the head unit.
+    ' A pump with a head curve keeps a flow unit for its flow and takes the head unit.
     <Test>
     Public Sub EpanetImportGivesAPumpCurveFlowAndHeadUnits()
         ImportEpa("pump.inp", "[JUNCTIONS]", ";ID  Elev  Demand  Pattern", " 2  10  0  ;", " 3  10  5  ;", "",
@@ -212,7 +212,7 @@ Public Class ImportExportTests
         Assert.That(Pump.JPump.PressureUnits, [Is].EqualTo("feet"))
     End Sub
 
-    ' L2: File > Export EPANET writes an assigned-flow junction as a junction with that flow as its
+    ' File > Export EPANET writes an assigned-flow junction as a junction with that flow as its
     ' demand, not as a reservoir whose head is the flow.
     <Test>
     Public Sub EpanetExportWritesAssignedFlowAsAJunction()
@@ -239,7 +239,7 @@ Public Class ImportExportTests
         Assert.That(Ids("[JUNCTIONS]"), Has.Member("2"), String.Join(vbLf, Lines))
     End Sub
 
-    ' L2: File > Export EPANET writes an absolute (D-W) roughness in millifeet, as the format reads
+    ' File > Export EPANET writes an absolute (D-W) roughness in millifeet, as the format reads
     ' it: 0.00015 ft is written as 0.15.
     <Test>
     Public Sub EpanetExportWritesAbsoluteRoughnessInMillifeet()
@@ -251,7 +251,7 @@ Public Class ImportExportTests
         Assert.That(Double.Parse(Row(5), Globalization.CultureInfo.InvariantCulture), [Is].EqualTo(0.15).Within(0.000001), String.Join(" ", Row))
     End Sub
 
-    ' L2: under a culture whose decimal mark is a comma, File > Export EPANET still writes numbers
+    ' Under a culture whose decimal mark is a comma, File > Export EPANET still writes numbers
     ' with a point: a pipe of 1000.5 ft is written as 1000.5.
     <Test>
     Public Sub EpanetExportWritesDecimalPointsUnderACommaCulture()
@@ -287,7 +287,7 @@ Public Class ImportExportTests
         Assert.That(Epa.EPAInfo.GetCommonJcts.Skip(1).Count(Function(C) C.Type = EPANetFile.EPA_JunctionTypes.Valve), [Is].EqualTo(1))
     End Sub
 
-    ' L8/L11 error path: "Export Now" (tb_File_ExportExcelNow) on a model without results reports
+    ' Error path: "Export Now" (tb_File_ExportExcelNow) on a model without results reports
     ' that the scenario's output file is missing and leaves the chosen workbook as it was. (The
     ' export of solved values is not tested: a run needs the native REFPROP.DLL, absent here.)
     <Test>
@@ -318,7 +318,7 @@ Public Class ImportExportTests
         End Using
     End Sub
 
-    ' I4: the cost library window (Database > Create Cost Library, MNU_DatabaseCostDatabaseCreate)
+    ' The cost library window (Database > Create Cost Library, MNU_DatabaseCostDatabaseCreate)
     ' exports a pipe cost template: New library on an engineering library (a small one of the
     ' test's, picked with the selector's Browse button), a material picked in its tree, Export
     ' (BTN_MaterialExport), the column window's Export button and the save dialog. The written

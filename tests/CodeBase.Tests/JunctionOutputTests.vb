@@ -1,5 +1,5 @@
 ''' <summary>
-''' The junction output's flags after a steady run (issue 39), built with the program's API and the
+''' The junction output's flags after a steady run, built with the program's API and the
 ''' junctions' property windows and run through the Run command (SolverStart in SteadyRunTests.vb).
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>

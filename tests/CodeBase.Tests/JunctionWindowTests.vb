@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' J2 between two assigned pressures, its property window filled as a user fills it (issues 48 and
-''' 49): the model, built with the program's API from behind the licence check (SolverStart in
+''' J2 between two assigned pressures, its property window filled as a user fills it:
+''' the model, built with the program's API from behind the licence check (SolverStart in
 ''' SteadyRunTests.vb), and the window, opened as a double-click opens it.
 ''' </summary>
 Friend Module JunctionWindows
@@ -51,7 +51,7 @@ Friend Module JunctionWindows
 
 End Module
 
-''' <summary>Junction property windows that refused OK or faulted on it (issue 48).</summary>
+''' <summary>Junction property windows that refused OK or faulted on it.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class JunctionWindowTests
 
@@ -66,7 +66,7 @@ Public Class JunctionWindowTests
         End Get
     End Property
 
-    ' Issue 48 (1): OK in the Area Change window stores the junction (DataOnCloseOK's 0 was its
+    ' OK in the Area Change window stores the junction (DataOnCloseOK's 0 was its
     ' "passed", which the window's close took for "failed").
     <Test>
     Public Sub AreaChangeTakesOK()
@@ -79,7 +79,7 @@ Public Class JunctionWindowTests
         Assert.That(J2.Defined, [Is].True)
     End Sub
 
-    ' Issue 48 (2): a smooth bend, r/D 1, takes OK with no error box (the bend's transient special
+    ' A smooth bend, r/D 1, takes OK with no error box (the bend's transient special
     ' condition was 0, "none", so the close read the window's transient options, which it has not)
     ' and is defined (the bend's pipes were taken for pivot pipes, which forced a user-specified K).
     <Test>
@@ -95,7 +95,7 @@ Public Class JunctionWindowTests
         Assert.That(J2.Defined, [Is].True)
     End Sub
 
-    ' Issue 48 (3): the Venturi window's OK ends with no exception (the close reads the window's
+    ' The Venturi window's OK ends with no exception (the close reads the window's
     ' saved state, which the window kept private).
     <Test>
     Public Sub VenturiTakesOKWithoutException()
@@ -134,7 +134,7 @@ Public Class JunctionWindowTests
         Assert.That(JctTagRegister.GetObjIndexFromTag(5), [Is].GreaterThan(0))
     End Sub
 
-    ' Issue 48 (4): a new control valve is named for its type.
+    ' A new control valve is named for its type.
     <Test>
     Public Sub NewControlValveIsNamedControlValve()
         Dim Api = NewAirModel()
@@ -164,7 +164,7 @@ Public Class JunctionWindowTests
         Next
     End Sub
 
-    ' Issue 66: Transfer in the valve's open-percent window with the equal-percentage profile
+    ' Transfer in the valve's open-percent window with the equal-percentage profile
     ' chosen gives the valve that profile (no branch took it, so the window's default was stored).
     <Test>
     Public Sub OpenPercentTransferKeepsEqualPercentage()
@@ -193,7 +193,7 @@ Public Class JunctionWindowTests
         Assert.That(Profile, [Is].EqualTo(CInt(OpenPctProfileEnum.OpenPctProfileOptionEqualPercentage)))
     End Sub
 
-    ' Issue 70: Add Time Offset on J1's transient table with every row holding a time, and the
+    ' Add Time Offset on J1's transient table with every row holding a time, and the
     ' offset window cancelled: the table is left as it was (the times were read one row past the
     ' grid's end, and a cancelled offset still moved the rows down under a second time-zero row).
     <Test>

@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Guessed numbers that broke jobs (issues 24, 25, 27, 28): the libraries' section numbers.
+''' Guessed numbers that broke jobs: the libraries' section numbers.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class LeftoverNumbersTests

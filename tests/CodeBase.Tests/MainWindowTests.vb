@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class MainWindowTests
 
-    ' A1: behind the licence check the program's start-up opens the main window with its workspace.
+    ' Behind the licence check the program's start-up opens the main window with its workspace.
     <Test>
     Public Sub StartUpOpensMainWindow()
         StartBehindLicenceCheck()
@@ -11,7 +11,7 @@ Public Class MainWindowTests
         Assert.That(FORMWorkspace, [Is].Not.Null)
     End Sub
 
-    ' Issue 13: the main menu shows its menus, and a click on Help > About runs the command through
+    ' The main menu shows its menus, and a click on Help > About runs the command through
     ' the program's dispatcher (Command_Click), which opens the About window.
     <Test>
     Public Sub MenuClickOpensAboutThroughDispatcher()
@@ -51,7 +51,7 @@ Public Class MainWindowTests
         Assert.That(shown.Owner, [Is].SameAs(FORMMDI))
     End Sub
 
-    ' Issue 16: after start-up the scenario manager's tree holds the base scenario and the layers
+    ' After start-up the scenario manager's tree holds the base scenario and the layers
     ' tree holds its two category roots with the default standard layer.
     <Test>
     Public Sub ScenarioAndLayerTreesShowNodes()

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class MenusTests
 
-    ' Issue 23: Window > Output shows the Output toolbar's items and hides the workspace-only ones,
+    ' Window > Output shows the Output toolbar's items and hides the workspace-only ones,
     ' Window > Workspace the reverse; ChangeMenus runs to its end (it records MenuIndex last).
     <Test>
     Public Sub ToolbarsFollowTheActiveWindow()
@@ -23,7 +23,7 @@ Public Class MenusTests
         End Try
     End Sub
 
-    ' Issue 30: on a model of two junctions and a pipe without results, View > Visual Report
+    ' On a model of two junctions and a pipe without results, View > Visual Report
     ' Control offers Input mode only; the input values chosen there (the pipe's and junctions'
     ' names, the junctions' type) show on the Visual Report window, which becomes the active
     ' primary window; Window > Workspace and Window > Visual Report switch to and from it.
@@ -78,7 +78,7 @@ Public Class MenusTests
         End Try
     End Sub
 
-    ' Issue 76: a junction with no saved Visual Report choice takes its label checkboxes from the
+    ' A junction with no saved Visual Report choice takes its label checkboxes from the
     ' workspace (here neither name nor number), not from the junction listed before it.
     <Test>
     Public Sub VisualReportJunctionRowIgnoresThePreviousRow()

@@ -82,7 +82,7 @@ Public Class ModelFileTests
         Return RunWithDialogs(Sub() FORMMDI.tb_File_open.PerformClick(), AnswerFile(FilePath))
     End Function
 
-    ' Issue 21: Save As → New → Open through the menu items brings the same model back, and the
+    ' Save As → New → Open through the menu items brings the same model back, and the
     ' caption and the recent-file list show the saved file.
     <Test>
     Public Sub SaveAsNewOpenRoundTrip()
@@ -110,7 +110,7 @@ Public Class ModelFileTests
         Assert.That(WorkspaceLayersDS.Tables("Layer").Rows.Count, [Is].EqualTo(1))
     End Sub
 
-    ' Issue 21: after File > New, recent file 1 (a rooted path of this system) opens the model.
+    ' After File > New, recent file 1 (a rooted path of this system) opens the model.
     <Test>
     Public Sub RecentFileReopens()
         BuildThreeJunctionModel()
@@ -127,7 +127,7 @@ Public Class ModelFileTests
         Assert.That(ModelSummary(), [Is].EqualTo(Before))
     End Sub
 
-    ' Issue 32: a note written in the design notebook is in the model file that File > Save As
+    ' A note written in the design notebook is in the model file that File > Save As
     ' writes, and File > Open brings it back (over what the notebook held since).
     <Test>
     Public Sub DesignNotebookNoteRoundTrip()
@@ -146,7 +146,7 @@ Public Class ModelFileTests
         Assert.That(DesignNotebookObj.NotebookApprovals(1), [Is].EqualTo(Tuple.Create("2026-12-17", "JS", "Tee North")))
     End Sub
 
-    ' Issue 66: a dead end's cost library goes into the model file that File > Save As writes,
+    ' A dead end's cost library goes into the model file that File > Save As writes,
     ' and File > Open brings it back.
     <Test>
     Public Sub DeadEndCostLibraryRoundTrip()
@@ -166,7 +166,7 @@ Public Class ModelFileTests
         Assert.That(JctObj(JctIndexFromTag(14)).JDeadEnd.JctCostDBDesc, [Is].EqualTo("Plant Costs"))
     End Sub
 
-    ' Issue 66: with an unsaved change to a model made before Workspace Layers, opening a recent
+    ' With an unsaved change to a model made before Workspace Layers, opening a recent
     ' file and answering Yes to saving, Yes to the layers assistant (closed unused) and No to
     ' "still save?" stops the open, so the change is kept.
     <Test>
@@ -199,7 +199,7 @@ Public Class ModelFileTests
         Assert.That(JctObj(JctIndexFromTag(12)).Name, [Is].EqualTo("Tee South"))
     End Sub
 
-    ' Issue 68: a graph saved with the incremental search method (1) comes back from File > Open
+    ' A graph saved with the incremental search method (1) comes back from File > Open
     ' with search method 1, not -1.
     <Test>
     Public Sub GraphSearchMethodRoundTrip()
@@ -216,7 +216,7 @@ Public Class ModelFileTests
         Assert.That(CurrentGraphSets.Single(Function(G) G.Name = "System Curve").SearchMethod, [Is].EqualTo(1))
     End Sub
 
-    ' Issue 68: eleven graph folders come back from File > Open in the order of their numbers
+    ' Eleven graph folders come back from File > Open in the order of their numbers
     ' (folder 10 last, not before folder 2), and keep those numbers.
     <Test>
     Public Sub GraphFolderOrderRoundTrip()
@@ -236,7 +236,7 @@ Public Class ModelFileTests
         Assert.That(CurrentGraphGroups("Folder 10").Index, [Is].EqualTo(10))
     End Sub
 
-    ' Issue 68: the last graph of a folder moved down with Move Graph Item Down goes into the next
+    ' The last graph of a folder moved down with Move Graph Item Down goes into the next
     ' folder, and File > Save As and File > Open keep it there.
     <Test>
     Public Sub GraphMovedIntoTheNextFolderRoundTrip()
@@ -262,7 +262,7 @@ Public Class ModelFileTests
         Assert.That(CurrentGraphSets.Single(Function(G) G.Name = "Moved Graph").Group, [Is].EqualTo("Folder 1"))
     End Sub
 
-    ' Issue 70 (HeatExchangerLink.vb): a valid thermal link that File > Save As writes is still
+    ' HeatExchangerLink.vb: a valid thermal link that File > Save As writes is still
     ' valid after File > Open (its "True" was read as a number, which made it invalid).
     <Test>
     Public Sub ValidThermalLinkRoundTrip()

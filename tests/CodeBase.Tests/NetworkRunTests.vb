@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Runs of models beyond one pipe (issue 34), built with the program's API on the workspace and the
+''' Runs of models beyond one pipe, built with the program's API on the workspace and the
 ''' junctions' property windows, run through the Run command from behind the licence check
 ''' (SolverStart in SteadyRunTests.vb): a branching gas network, and the transient run.
 ''' </summary>
@@ -61,7 +61,7 @@ Public Class NetworkRunTests
         Return Points
     End Function
 
-    ' Issue 34: J1 100 psia -> P1 (1000 ft) -> branch J2 -> P2 (500 ft) -> J3 90 psia and P3 (800 ft)
+    ' J1 100 psia -> P1 (1000 ft) -> branch J2 -> P2 (500 ft) -> J3 90 psia and P3 (800 ft)
     ' -> J4 85 psia, air at 70 deg. F. By hand (isothermal Darcy-Weisbach with Colebrook, stagnation
     ' pressures at the junctions): 90.26 psia at J2, 2.552 = 0.548 + 2.004 lbm/s.
     <Test>
@@ -83,7 +83,7 @@ Public Class NetworkRunTests
         Assert.That(OutputValue(Api.AFTAPIGetJunctionCommonOutputValue(2, AFTAPIParameters.APIParamJunctionCommonOutput.PressureStagnationInlet, "psia")), [Is].EqualTo(90.26).Within(0.5).Percent)
     End Sub
 
-    ' Issue 34: a transient run (the XTS module; the test stands in for the module check-out) of
+    ' A transient run (the XTS module; the test stands in for the module check-out) of
     ' J1 100 psia -> P1 -> valve J2 (Cv 500), closing from 2 s to 4 s to 2 % of its Cv -> P2 -> J3
     ' 90 psia, 0 to 4 s in steps of 1 s; the pressure at the valve, graphed against time on Graph
     ' Results, rises after the closure from the run's 93.5 psia towards J1's 100 psia. (Shut to 0 %, each
@@ -138,7 +138,7 @@ Public Class NetworkRunTests
         End Try
     End Sub
 
-    ' Issue 60: a transient run (XTS, as above) of J1, an assigned flow set in its window (2 lbm/s of
+    ' A transient run (XTS, as above) of J1, an assigned flow set in its window (2 lbm/s of
     ' air at 70 deg. F, Inflow; transient Relative against time: 100 % to 1 s, rising to 150 % at
     ' 3 s) -> P1 (1000 ft) -> J2 90 psia, 0 to 5 s in steps of 0.5 s. By hand (isothermal
     ' Darcy-Weisbach with Colebrook, f 0.0172 and 0.0169): J1 96.2 psia stagnation at 2 lbm/s,
@@ -213,7 +213,7 @@ Public Class NetworkRunTests
                     [Is].EqualTo({0, 0, 1}).Within(0.0001))
     End Sub
 
-    ' Issue 68: a transient run timed in minutes (XTS, as above) of J1 100 psia -> P1 (1000 ft) -> J2
+    ' A transient run timed in minutes (XTS, as above) of J1 100 psia -> P1 (1000 ft) -> J2
     ' 90 psia, 0 to 0.05 min in steps of 1 s. On Graph Results' XTS page a user-specified time range
     ' starts out as the run's own, 0 to 3 s (not its 3 s taken again as minutes, 180 s).
     <Test>

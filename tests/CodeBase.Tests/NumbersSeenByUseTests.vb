@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Numbers seen by use (issue 45): the Model Data window's junction tables, a velocity design
+''' Numbers seen by use: the Model Data window's junction tables, a velocity design
 ''' alert through a run to its line on the velocity profile, and the profile pipe list's None and
 ''' Invert buttons. Models are built with the program's API and run through the Run command from
 ''' behind the licence check (SolverStart in SteadyRunTests.vb).
@@ -14,7 +14,7 @@ Public Class NumbersSeenByUseTests
         NewModelClearingOutput()
     End Sub
 
-    ' Issue 45: three assigned pressures (100, 95, 90 psia) and two pipes; Window > Model Data shows
+    ' Three assigned pressures (100, 95, 90 psia) and two pipes; Window > Model Data shows
     ' the Assigned Pressure tab, and its table holds each junction's pressure.
     <Test>
     Public Sub ModelDataShowsTheJunctionTable()
@@ -39,7 +39,7 @@ Public Class NumbersSeenByUseTests
         Assert.That(Cells, Does.Contain("100").And.Contain("95").And.Contain("90"))
     End Sub
 
-    ' Issue 70 (Output_Mod.7.vb): the absolute flow tolerance chosen in the Tolerance section of
+    ' Output_Mod.7.vb: the absolute flow tolerance chosen in the Tolerance section of
     ' Analysis > Steady Solution Control, then a model built; Window > Model Data's general list gives
     ' the mass flow rate tolerance once (the Output window's list is written by the same routine).
     <Test>
@@ -130,7 +130,7 @@ Public Class NumbersSeenByUseTests
         End Try
     End Function
 
-    ' Issue 45: a pipe alert "velocity at most 50 feet/sec" on P1 (J1 100 psia to J2 90 psia, 1000 ft
+    ' A pipe alert "velocity at most 50 feet/sec" on P1 (J1 100 psia to J2 90 psia, 1000 ft
     ' of 4 in: 58 to 65 ft/s) is taken at the Design Alert Manager's OK and through a run without a
     ' unit error, and the velocity profile with its Alerts box checked draws the alert at 50.
     <Test>
@@ -169,7 +169,7 @@ Public Class NumbersSeenByUseTests
         Assert.That(Line.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Select(Function(P) P.Values(0)), [Is].All.EqualTo(50).Within(0.01))
     End Sub
 
-    ' Issue 45: on Graph Results' profile pipe list (J1 100, J2 95, J3 90 psia, P1 and P2 between
+    ' On Graph Results' profile pipe list (J1 100, J2 95, J3 90 psia, P1 and P2 between
     ' them), with P1 checked Invert checks P2 alone, and None then checks none.
     <Test>
     Public Sub PipeListNoneAndInvertDoWhatTheySay()
@@ -196,7 +196,7 @@ Public Class NumbersSeenByUseTests
         Assert.That(Log.Messages, [Is].Empty)
     End Sub
 
-    ' Issue 74 (Screen_Cls.vb): Base Area chosen for the Model Data screen table; a screen whose
+    ' Screen_Cls.vb: Base Area chosen for the Model Data screen table; a screen whose
     ' base area is the upstream pipe's reduced area shows that under Base Area.
     <Test>
     Public Sub ModelDataShowsAScreensReducedBaseArea()

@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Pipe edits from the menus and the pipe's own window, on a small model built through the API
-''' (issue 25). Tests begin behind the licence check (ProgramStart).
+''' Pipe edits from the menus and the pipe's own window, on a small model built through the API.
+''' Tests begin behind the licence check (ProgramStart).
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class PipeEditTests
@@ -35,7 +35,7 @@ Public Class PipeEditTests
         Return True
     End Function
 
-    ' Issue 25 (2): a pipe's length edited in its window (opened as a double-click opens it) is kept.
+    ' A pipe's length edited in its window (opened as a double-click opens it) is kept.
     <Test>
     Public Sub PipeLengthEditedInItsWindowIsKept()
         BuildOnePipeModel()
@@ -46,7 +46,7 @@ Public Class PipeEditTests
         Assert.That(PipeObj(1).LengthTotal, [Is].EqualTo(250).Within(0.001))
     End Sub
 
-    ' Issue 25 (1): a new pipe's record (empty name) reads back field for field.
+    ' A new pipe's record (empty name) reads back field for field.
     <Test>
     Public Sub PipeRecordReadsBackWithEmptyName()
         BuildOnePipeModel()
@@ -63,7 +63,7 @@ Public Class PipeEditTests
         Assert.That(Copy.BuildData().Split(","c).Length, [Is].EqualTo(Record.Split(","c).Length))
     End Sub
 
-    ' Issue 72 (Pipe_Cls.18.vb): a pipe's notes ending in a space read back as written, and the
+    ' Pipe_Cls.18.vb: a pipe's notes ending in a space read back as written, and the
     ' field after them keeps its place.
     <Test>
     Public Sub PipeNotesEndingInSpaceReadBack()
@@ -76,7 +76,7 @@ Public Class PipeEditTests
         Assert.That(Copy.DesignFactorHeatTransfer, [Is].EqualTo(PipeObj(1).DesignFactorHeatTransfer))
     End Sub
 
-    ' Issue 25 (2): Edit > Global Pipe Edit applies a length set in the template pipe's window to
+    ' Edit > Global Pipe Edit applies a length set in the template pipe's window to
     ' the pipes chosen, and leaves the others.
     <Test>
     Public Sub GlobalPipeEditAppliesLengthToChosenPipes()
@@ -116,7 +116,7 @@ Public Class PipeEditTests
                Doc.Cast(Of Northwoods.Go.GoObject).Count(Function(o) o IsNot WorkspacePrePasteObject)
     End Function
 
-    ' Issue 25 (6): Edit > Paste of a copied pipe and its junctions, then Undo, then Redo, each
+    ' Edit > Paste of a copied pipe and its junctions, then Undo, then Redo, each
     ' leaves the model as it was before that step, with no message.
     <Test>
     Public Sub PasteThenUndoThenRedo()
@@ -142,7 +142,7 @@ Public Class PipeEditTests
         Assert.That(ModelState(), [Is].EqualTo(Pasted))
     End Sub
 
-    ' Issue 25 (6): Edit > Delete of a visible pipe (one whose number no junction has) deletes
+    ' Edit > Delete of a visible pipe (one whose number no junction has) deletes
     ' it with no prompt about hidden objects.
     <Test>
     Public Sub VisiblePipeDeletedWithoutHiddenObjectsPrompt()
@@ -158,7 +158,7 @@ Public Class PipeEditTests
         Assert.That(MaxPipeIndex, [Is].EqualTo(1))
     End Sub
 
-    ' Issue 25 (6): in a model with a fluid, an assigned-pressure junction given pressure,
+    ' In a model with a fluid, an assigned-pressure junction given pressure,
     ' temperature and elevation in its window takes the model's fluid and is defined, so Database >
     ' Add to Library no longer refuses it for lacking required data.
     <Test>
@@ -184,7 +184,7 @@ Public Class PipeEditTests
         Assert.That(JctObj(1).Defined, [Is].True)
     End Sub
 
-    ' Issue 68 (Graph.vb): renumbering a pipe renames it in a stored transient pipe graph; an entry
+    ' Graph.vb: renumbering a pipe renames it in a stored transient pipe graph; an entry
     ' with no tail does not take the tail of the entry before it.
     <Test>
     Public Sub RenumberedPipeKeepsTransientGraphEntries()
@@ -200,7 +200,7 @@ Public Class PipeEditTests
         Assert.That(Saved.List1, [Is].EqualTo({"AB000002_1", "AB000007"}))
     End Sub
 
-    ' Issue 72 (PipeFittingLoss.vb): a special dynamic-K entry (ID 801) adds nothing to the pipe's
+    ' PipeFittingLoss.vb: a special dynamic-K entry (ID 801) adds nothing to the pipe's
     ' K, so a static K of 2.5 beside it stays 2.5.
     <Test>
     Public Sub SpecialDynamicKEntryLeavesPipeKUnchanged()
@@ -212,7 +212,7 @@ Public Class PipeEditTests
         Assert.That(PipeObj(1).AddLossK(False), [Is].EqualTo(2.5).Within(0.001))
     End Sub
 
-    ' Issue 72 (Pipe_Form.3.vb): with the final length blank, showing the elevation graph in
+    ' Pipe_Form.3.vb: with the final length blank, showing the elevation graph in
     ' length-along-pipe mode keeps the lengths and elevations entered in the grid.
     <Test>
     Public Sub ElevationGraphKeepsGridWhenFinalLengthBlank()

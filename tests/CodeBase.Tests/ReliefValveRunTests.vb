@@ -1,5 +1,5 @@
 ''' <summary>
-''' Runs through a relief valve (issue 55): J1 -> P1 500 ft -> J2 relief valve -> P2 500 ft -> J3
+''' Runs through a relief valve: J1 -> P1 500 ft -> J2 relief valve -> P2 500 ft -> J3
 ''' 90 psia, air at 70 deg. F, 4 in pipes (ModelWithJunction in JunctionWindowTests.vb), the valve
 ''' set up in its property window: crack 95, blowdown 90 in the units the window offers (psia),
 ''' Cv 50, xT 0.7. Analysis > Run from behind the licence check.
@@ -34,7 +34,7 @@ Public Class ReliefValveRunTests
         RunToCompletion("ReliefValveRun")
     End Sub
 
-    ' Issue 55: the run takes the valve's settings as the pressures the window offered (its OK
+    ' The run takes the valve's settings as the pressures the window offered (its OK
     ' stored them as head, so the run stopped behind a length conversion window), and with J1 at
     ' 92 psia, below the 95 psia crack pressure, the valve stays closed.
     <Test>
@@ -44,7 +44,7 @@ Public Class ReliefValveRunTests
         Assert.That(P1MassFlow(), [Is].EqualTo(0).Within(0.001))
     End Sub
 
-    ' Issue 55: above its crack pressure the valve opens. By the ISA gas-valve formula and
+    ' Above its crack pressure the valve opens. By the ISA gas-valve formula and
     ' isothermal Darcy-Weisbach, Cv 50 wide open passes 1.53 lbm/s with 98.2 psia static at its
     ' inlet.
     <Test>

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The scenario manager from the menus on a small model built through the API (issue 25): a
+''' The scenario manager from the menus on a small model built through the API: a
 ''' child made, switched to and back, each scenario keeping its own values, compared with its
 ''' parent. Tests begin behind the licence check (ProgramStart).
 ''' </summary>
@@ -44,7 +44,7 @@ Public Class ScenarioTests
         End Get
     End Property
 
-    ' Issue 25 (3, 4, 5): the scenario manager makes a child of the base scenario, switches to it
+    ' The scenario manager makes a child of the base scenario, switches to it
     ' and back (and View > Last Scenario), each keeping its own pipe length; Tools > Compare
     ' Scenarios > Current vs. Parent shows both lengths.
     <Test>
@@ -164,7 +164,7 @@ Public Class ScenarioTests
         Assert.That(ModelSavedFlag, [Is].EqualTo(ModelSaveFlagEnum.modelIsSaved))
     End Sub
 
-    ' Issue 68 (General_Table_Form): the compared tables' view (View Details) shows a table one
+    ' General_Table_Form: the compared tables' view (View Details) shows a table one
     ' point longer than its grid's data rows whole, the grid grown to take the last point.
     <Test>
     Public Sub ComparedTableOnePointLongerThanTheGridIsShownWhole()

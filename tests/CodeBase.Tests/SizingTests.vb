@@ -47,7 +47,7 @@ Public Class SizingTests
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Shown, {EventArgs.Empty})
     End Sub
 
-    ' Issue 32: Window > Sizing shows the Objective page; the objective chosen there (perform sizing,
+    ' Window > Sizing shows the Objective page; the objective chosen there (perform sizing,
     ' for pipe weight) reaches the model's sizing data; the Size/Cost Assignments and Assign Cost
     ' Libraries steps show their pages, the step clicked being the one step checked.
     <Test>
@@ -90,7 +90,7 @@ Public Class SizingTests
         Next
     End Sub
 
-    ' Issues 47, 54: Perform Sizing set up on the sizing window's pages as a user does it (P1 of the
+    ' Perform Sizing set up on the sizing window's pages as a user does it (P1 of the
     ' shipped steel, 4 in Sch 40; pipe weight; P1 sized from a candidate set of the steel's Sch 40
     ' sizes; a design requirement on P1, mass flow at least Flow lbm/s; continuous or discrete
     ' sizing), then Analysis > Run; returns the run's log.
@@ -202,7 +202,7 @@ Public Class SizingTests
         Return RunWithDialogs(Sub() Assert.That(RunModelBehindLicenceCheck(), [Is].True), AnswerRun(ModelPath))
     End Function
 
-    ' Issues 54 (3), 61: continuous sizing meets the requirement at the least weight: for 3 lbm/s
+    ' Continuous sizing meets the requirement at the least weight: for 3 lbm/s
     ' P1's inner diameter 4.234 in (by hand: isothermal Darcy-Weisbach with Colebrook), its flow
     ' 3 lbm/s within the violated-requirement tolerance (0.003, 1 % over it allowed), its weight
     ' above the 10,801 lbm of the 4 in start (1000 ft of 4 inch Sch 40 steel at 490 lbm/ft3),
@@ -219,7 +219,7 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
-    ' Issue 54 (4): discrete sizing gives P1 the smallest Sch 40 size of the set that passes
+    ' Discrete sizing gives P1 the smallest Sch 40 size of the set that passes
     ' 2 lbm/s: 4 in, 2.629 lbm/s by hand (the set's next size down, 2 in, passes far less).
     <Test>
     Public Sub DiscreteSizingTakesTheSmallestSizeThatMeetsTheRequirement()
@@ -232,7 +232,7 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
-    ' Issue 70 (Optimization_Mod.28.vb): P1 and P2 moved into a new common size group on the
+    ' Optimization_Mod.28.vb: P1 and P2 moved into a new common size group on the
     ' Size/Cost Assignments page are linked (one the group's basis, the other to it); the sizing
     ' window's Undo takes both out of the group again and leaves neither linked.
     <Test>
@@ -288,7 +288,7 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
-    ' Issue 70 (Optimization_Mod.15.vb): continuous sizing takes its design variable scaling from
+    ' Optimization_Mod.15.vb: continuous sizing takes its design variable scaling from
     ' its own controls. Goal seek's Desired Design Variable Scaled Values set to 1 in Analysis
     ' Setup, then goal seek ignored: sizing P1, its own setting at 0 as a new model has it (0 or
     ' less: no scaling), runs with the solver's scaling off (IPRM(2) = -1 among the parameters
@@ -325,7 +325,7 @@ Public Class SizingTests
         End Try
     End Sub
 
-    ' Issue 74 (SizingDesignRequirements_UC.10.vb): a general junction design requirement renamed on
+    ' SizingDesignRequirements_UC.10.vb: a general junction design requirement renamed on
     ' the Design Requirements page shows its new name over its own column of the application grid,
     ' column 2 after the junction type column; the type column keeps its title.
     <Test>
@@ -413,7 +413,7 @@ Public Class SizingTests
         ClickCell(Grid, Enumerable.Range(1, Grid.Rows - 1).First(Function(Row) CInt(Grid.RowData(Row)) = SetIndex), 0)
     End Sub
 
-    ' Issue 74 (SizingCandidateSets_UC.vb): a candidate set that no pipe uses, deleted on the
+    ' SizingCandidateSets_UC.vb: a candidate set that no pipe uses, deleted on the
     ' Candidate Sets page, marks the model changed, so the deletion is not lost unsaved.
     <Test>
     Public Sub DeletingAnUnusedCandidateSetMarksTheModelChanged()
@@ -432,7 +432,7 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
-    ' Issue 74 (SizingCandidateSets_UC.vb): renaming a candidate set to the name of another is
+    ' SizingCandidateSets_UC.vb: renaming a candidate set to the name of another is
     ' refused with a message, as New Set refuses it; both sets keep their own names.
     <Test>
     Public Sub RenamingACandidateSetToAnotherSetsNameIsRefused()

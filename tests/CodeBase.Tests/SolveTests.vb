@@ -21,7 +21,7 @@ Public Class SolveTests
         Return Api
     End Function
 
-    ' C1/C2 + issue 11: junctions and a pipe added through the program's API are on the workspace diagram.
+    ' Junctions and a pipe added through the program's API are on the workspace diagram.
     <Test>
     Public Sub ModelBuiltThroughApiIsOnWorkspace()
         BuildOnePipeModel()
@@ -33,7 +33,7 @@ Public Class SolveTests
         Assert.That(Doc.Contains(PipeObj(1).GoPipe), [Is].True)
     End Sub
 
-    ' C2: a pipe drawn from one junction to another is joined to them, inlet to outlet, by the
+    ' A pipe drawn from one junction to another is joined to them, inlet to outlet, by the
     ' connection pass the Run command makes first (MNU_AnalysisRun: AutoConnectAll).
     <Test>
     Public Sub PipeDrawnBetweenJunctionsIsConnectedToThem()
@@ -43,7 +43,7 @@ Public Class SolveTests
         Assert.That(PipeObj(1).DownstreamJctIndex, [Is].EqualTo(JctTagRegister.GetObjIndexFromTag(OutletJctTag)))
     End Sub
 
-    ' C1/C2 rule: a junction or pipe number already in use is refused, and nothing is added.
+    ' A junction or pipe number already in use is refused, and nothing is added.
     <Test>
     Public Sub NumberAlreadyInUseIsRefused()
         Dim Api = BuildOnePipeModel()
@@ -62,7 +62,7 @@ Public Class SolveTests
         Assert.That(CommonNumbers.FormatNum("-123.456", 4, 0), [Is].EqualTo("-123.5"))
     End Sub
 
-    ' Issue 74 (Solver3.vb): a cross-flow exchanger whose unmixed stream has the larger capacity rate
+    ' Solver3.vb: a cross-flow exchanger whose unmixed stream has the larger capacity rate
     ' (2 against 1, so Cr 0.5), NTU 3, has the effectiveness of the Cmin-mixed relation,
     ' 1 - Exp(-(1 - Exp(-Cr NTU)) / Cr) = 0.7885, whichever stream is the unmixed one (types 4 and 5).
     <Test>

@@ -300,7 +300,7 @@ Public Class SteadyRunTests
         Return OutputValue(Api.AFTAPIGetPipeOutputValue(1, Parameter, Units))
     End Function
 
-    ' F1: a one-pipe gas run agrees with the hand calculation (issue 33).
+    ' A one-pipe gas run agrees with the hand calculation.
     <Test>
     Public Sub OnePipeGasRunAgreesWithHandCalculation()
         RunOnePipeAirModel()
@@ -330,7 +330,7 @@ Public Class SteadyRunTests
         End Try
     End Sub
 
-    ' F2: the Output window's pipe and junction tables show the run's flow and pressures by default.
+    ' The Output window's pipe and junction tables show the run's flow and pressures by default.
     <Test>
     Public Sub OutputTablesShowTheFlowAndPressures()
         RunOnePipeAirModel()
@@ -345,12 +345,12 @@ Public Class SteadyRunTests
         Assert.That(Cell(FORMOutput.GRD_PipeOutput, 1, "Pressure Static Outlet"), [Is].EqualTo(89.79).Within(0.5).Percent)
         Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 1, "Pressure Static Inlet"), [Is].EqualTo(99.81).Within(0.5).Percent)
         Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Mass Flow Rate"), [Is].EqualTo(HandMassFlow).Within(0.5).Percent)
-        ' J2's inlet is where the flow arrives from P1 (issue 39): the pipe's outlet, and J2's own 90 psia.
+        ' J2's inlet is where the flow arrives from P1: the pipe's outlet, and J2's own 90 psia.
         Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Pressure Static Inlet"), [Is].EqualTo(89.79).Within(0.5).Percent)
         Assert.That(Cell(FORMOutput.GRDLST_JunctionOutput(0), 2, "Pressure Stagnation Inlet"), [Is].EqualTo(90.0).Within(0.5).Percent)
     End Sub
 
-    ' F3: Graph Results plots the static pressure along the pipe, and only that (no maximum or minimum series).
+    ' Graph Results plots the static pressure along the pipe, and only that (no maximum or minimum series).
     <Test>
     Public Sub ProfileGraphPlotsThePressureAlongThePipe()
         RunOnePipeAirModel()
@@ -405,7 +405,7 @@ Public Class SteadyRunTests
         Assert.That(Inlet.Values(0), [Is].EqualTo(PipeOutput(AFTAPIParameters.APIParamPipeOutput.EnthalpyStaticInlet, "kJ/kg")).Within(0.5).Percent)
     End Sub
 
-    ' Issue 68 (Graph_UC.3.vb): on a pressure profile of P1 (0 to 1000 ft), junction labels at a
+    ' Graph_UC.3.vb: on a pressure profile of P1 (0 to 1000 ft), junction labels at a
     ' shared pipe position (300 ft) each get a line, and so does every label after them (600 ft).
     <Test>
     Public Sub ProfileGraphPlacesJunctionLabelsSharingAPosition()
@@ -429,7 +429,7 @@ Public Class SteadyRunTests
         End Try
     End Sub
 
-    ' Issue 68 (Graph_UC.15.vb): Generation Details lists the graph's explanation one line a row,
+    ' Graph_UC.15.vb: Generation Details lists the graph's explanation one line a row,
     ' its lines begun with vbCr as the curve explanations are, and a line break after them as
     ' AppendLine writes it, with no stray line-feed.
     <Test>
@@ -455,7 +455,7 @@ Public Class SteadyRunTests
         Assert.That(Rows, [Is].EqualTo({"Number of Pumps in Composite Curve = 2", "Pump Relationship: Parallel", "", "PLOTTING SYSTEM CURVE", "", "Note that all Pumps below are set to Fixed Flows."}))
     End Sub
 
-    ' Issue 68: a profile along two pipes that both point away from the middle junction (J2 -> P1 ->
+    ' A profile along two pipes that both point away from the middle junction (J2 -> P1 ->
     ' J1, J2 -> P2 -> J3) with no flow, J1 and J3 both at 100 psia: the path runs through P1 against
     ' its direction and on through P2, 1500 ft in all, and the graph is made.
     <Test>
@@ -472,7 +472,7 @@ Public Class SteadyRunTests
         Assert.That(Profile.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint).Max(Function(P) P.NumericalArgument), [Is].EqualTo(1500).Within(0.1).Percent)
     End Sub
 
-    ' Issue 74 (SolutionProgress_Form.vb): Pause in the progress window (or the API's pause) offers
+    ' SolutionProgress_Form.vb: Pause in the progress window (or the API's pause) offers
     ' View Output, Workspace and Graphs, to look at the results so far.
     <Test>
     Public Sub PauseOffersTheResultsSoFar()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Runs through a valve, a control valve and a compressor (issue 49): J1 100 psia -> P1 500 ft -> J2
+''' Runs through a valve, a control valve and a compressor: J1 100 psia -> P1 500 ft -> J2
 ''' -> P2 500 ft -> J3, air at 70 deg. F, 4 in pipes of steel's roughness, J2 set up in its property
 ''' window (JunctionWindows in JunctionWindowTests.vb), Analysis > Run from behind the licence check
 ''' (SolverStart in SteadyRunTests.vb).
@@ -36,7 +36,7 @@ Public Class ValveRunTests
         RunToCompletion("ValveRun")
     End Sub
 
-    ' Issue 49 (1): the valve's flow through the junction is the flow its pipes carry (the valve was
+    ' The valve's flow through the junction is the flow its pipes carry (the valve was
     ' taken for closed: its "pressure defined" status was the closed status's number).
     ' By the ISA gas-valve formula, Cv 150 and xT 0.72 pass 2.362 lbm/s here.
     <Test>
@@ -47,7 +47,7 @@ Public Class ValveRunTests
         Assert.That(J2Value(AFTAPIParameters.APIParamJunctionCommonOutput.MassFlowRateThroughJunction, "lbm/sec"), [Is].EqualTo(PipeFlow).Within(0.01).Percent)
     End Sub
 
-    ' Issue 49 (1): File > New leaves no row of the run behind in the Output window's junction
+    ' File > New leaves no row of the run behind in the Output window's junction
     ' tables, the valve's own table among them.
     <Test>
     Public Sub NewModelLeavesNoValveRow()
@@ -58,7 +58,7 @@ Public Class ValveRunTests
         Assert.That(FORMOutput.GRDLST_JunctionOutput(0).Rows, [Is].EqualTo(1))
     End Sub
 
-    ' Issue 49 (2): a pressure-reducing valve holding 70 psia (stagnation) at its outlet, J3 60 psia.
+    ' A pressure-reducing valve holding 70 psia (stagnation) at its outlet, J3 60 psia.
     ' By hand: P2 takes 3.019 lbm/s from 70 psia stagnation (69.64 static) to J3's 60 psia; that flow
     ' through P1 from J1's 100 psia leaves 93.05 psia static at the valve's inlet.
     <Test>
@@ -77,7 +77,7 @@ Public Class ValveRunTests
         Assert.That(PipeValue(1, AFTAPIParameters.APIParamPipeOutput.PressureStaticOutlet, "psia"), [Is].EqualTo(93.05).Within(0.5).Percent)
     End Sub
 
-    ' Issue 49 (2): the same valve with its set point taken as static (the window's "Static"
+    ' The same valve with its set point taken as static (the window's "Static"
     ' option). By hand: P2 takes 3.080 lbm/s from 70 psia static to J3's 60 psia; that flow through
     ' P1 from J1's 100 psia leaves 92.75 psia static at the valve's inlet.
     <Test>
@@ -95,7 +95,7 @@ Public Class ValveRunTests
         Assert.That(PipeValue(1, AFTAPIParameters.APIParamPipeOutput.PressureStaticOutlet, "psia"), [Is].EqualTo(92.75).Within(0.5).Percent)
     End Sub
 
-    ' Issue 49 (3): a compressor with a fixed 20 psid rise, J3 90 psia. By hand: 4.48 lbm/s, P1
+    ' A compressor with a fixed 20 psid rise, J3 90 psia. By hand: 4.48 lbm/s, P1
     ' 99.44 -> 84.0 psia static, P2 104.0 -> 89.37 psia.
     <Test>
     Public Sub CompressorRaisesThePressureBy20Psi()
@@ -115,7 +115,7 @@ Public Class ValveRunTests
         Assert.That(PipeValue(1, AFTAPIParameters.APIParamPipeOutput.MassFlowRate, "lbm/sec"), [Is].EqualTo(4.48).Within(0.5).Percent)
     End Sub
 
-    ' Issue 70: a round-edged orifice of 2.828 in (half the 4 in pipes' area) and r/D 0.1, J3 90 psia.
+    ' A round-edged orifice of 2.828 in (half the 4 in pipes' area) and r/D 0.1, J3 90 psia.
     ' By the round-edged orifice formula, K = (sqrt(x) (1 - f)^0.375 + (1 - f))^2 / f^2 with
     ' x = 0.03 + 0.47 * 10^(-7.7 r/D) = 0.1098 and f = 0.5: K = 2.284 (at r/D 0 it is the
     ' square-edged 0.707 (1 - f)^0.375 form).

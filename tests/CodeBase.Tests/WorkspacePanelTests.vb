@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Issue 46: the workspace's List Undefined Objects panel, the layer tree's heading rows, and
+''' The workspace's List Undefined Objects panel, the layer tree's heading rows, and
 ''' File > Save Graph As, from behind the licence check (SolverStart in SteadyRunTests.vb).
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
@@ -28,7 +28,7 @@ Public Class WorkspacePanelTests
         Return FORMWorkspace.UndefinedObjectsForm1.LST_UndefinedPipes.Items.Cast(Of AFTListItem).Select(Function(I) I.Name.Split(ControlChars.Tab)(0)).ToArray()
     End Function
 
-    ' Issue 46: P3 lacks its length and is listed; the panel closed, P4 is added without a length,
+    ' P3 lacks its length and is listed; the panel closed, P4 is added without a length,
     ' and the next listing shows both.
     <Test>
     Public Sub UndefinedListShowsEachUndefinedPipe()
@@ -66,7 +66,7 @@ Public Class WorkspacePanelTests
         Next
     End Sub
 
-    ' Issue 46: clicking the layer tree's "Standard" heading row, and File > New with "Layer 1"
+    ' Clicking the layer tree's "Standard" heading row, and File > New with "Layer 1"
     ' focused, raise nothing, and New leaves "Layer 1" under the heading.
     <Test>
     Public Sub LayerTreeTakesItsHeadingRowAndFileNew()
@@ -83,7 +83,7 @@ Public Class WorkspacePanelTests
         Assert.That(LayerNames(), [Is].EqualTo({"Layer 1"}))
     End Sub
 
-    ' Issue 76: a design alert layer made through the layer tree, deleted, and a new one made: the
+    ' A design alert layer made through the layer tree, deleted, and a new one made: the
     ' new layer takes the deleted one's ID but not its alert settings.
     <Test>
     Public Sub NewLayerTakesNoSettingsOfADeletedLayer()
@@ -103,7 +103,7 @@ Public Class WorkspacePanelTests
         Assert.That(AlertSpec(DeletedID), [Is].Not.SameAs(Deleted))
     End Sub
 
-    ' Issue 46: with the pressure profile of a one-pipe run showing, File > Save Graph As answered
+    ' With the pressure profile of a one-pipe run showing, File > Save Graph As answered
     ' with graph.png writes the graph: inside its frame, the axes, labels and line are drawn.
     <Test>
     Public Sub SaveGraphAsWritesTheGraph()
@@ -136,7 +136,7 @@ Public Class WorkspacePanelTests
         Assert.That(Dark, [Is].GreaterThan(500))
     End Sub
 
-    ' Issue 57: after a two-pipe model's run and its Graph Results, File > New and a run of J1 100
+    ' After a two-pipe model's run and its Graph Results, File > New and a run of J1 100
     ' psia, P7 1000 ft, J2 90 psia: Graph Results' profile list offers P7 alone, and the static
     ' pressure along P7 runs from the one-pipe run's 99.81 to 89.79 psia.
     <Test>
