@@ -5809,7 +5809,7 @@ Public Enum PropStatusEnum
     defstatinvalid
 End Enum
 
-''' <summary>Used in SolveMod.15.vb, compared with Fluid.FluidType, where 2 and 3 are the Chempak fluid types (issue 24, item 1; Fluid.ParseData: 2 To 3 premix and parametric).</summary>
+''' <summary>Used in SolveMod.15.vb, compared with Fluid.FluidType, where 2 and 3 are the Chempak fluid types (Fluid.ParseData: 2 To 3 premix and parametric).</summary>
 Public Enum ProgType
     ChilledWater = 2
     Glycol = 3
