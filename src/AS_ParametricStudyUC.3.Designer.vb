@@ -1,4 +1,0 @@
-Partial Class AS_ParametricStudyUC
-    Inherits System.Windows.Forms.UserControl
-
-End Class
