@@ -2301,7 +2301,7 @@ Imports Northwoods.Go.Draw
                 Dim j As AFTView_Junction = CType(o.Parent, AFTView_Junction)
                 If j.AFTJunction.Locked Then
                     Dim Message As String = "Some of the objects you are trying to rotate are locked. Do you still want to rotate the objects?"
-                    If ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0) = DialogResult.Yes Then
+                    If ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0) = DialogResult.Yes Then
                         Exit For
                     Else
                         Exit Sub
@@ -2311,7 +2311,7 @@ Imports Northwoods.Go.Draw
                 Dim ar As AFTView_Pipe = CType(o, AFTView_Pipe)
                 If ar.AFTPipe.Locked Then
                     Dim Message As String = "Some of the objects you are trying to rotate are locked. Do you still want to rotate the objects?"
-                    If ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0) = DialogResult.Yes Then
+                    If ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0) = DialogResult.Yes Then
                         Exit For
                     Else
                         Exit Sub

@@ -595,7 +595,7 @@ Imports Northwoods.Go.GoObject
 
     Friend Sub ShowProperties()
         ' modify properties of pipe
-        ShowMessage("Properties for FlowLink NYI", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+        ShowMessage("Properties for FlowLink NYI", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
     End Sub
 
 

@@ -543,7 +543,7 @@ Partial Module ASME97Steam_Mod
                 ' Any other region shows a modal message and returns ErrorCode 1 without writing
                 ' any outputs.
                 errormessage = "Region = " & ToSTR(CurrentRegion)
-                ShowMessage(errormessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage(errormessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 ErrorCode = 1
                 Exit Sub
         End Select

@@ -301,7 +301,7 @@ Partial Class AS_Fluid_GasUC
 
 
                 msg = "If you switch databases the mixture information will be lost. Do you still want to change databases?"
-                ansr = ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+                ansr = ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
                 If ansr = DialogResult.No Then
 
                     ' Answering No selects Chempak, whatever database was chosen before. Its

@@ -111,7 +111,7 @@ Partial Class AS_Fluid_GasUC
                         ' is Chempak, otherwise REFPROP. With no saved fluids the name stays
                         ' Chempak.
                         If (SaveSystemData.NumberOfProjectFluids > 0) Then LibraryName = If(SaveSystemData.ProjectFluid(1).FluidType = FluidDatabase.Chempak, "Chempak", "REFPROP")
-                        Result = ShowMessage(("You have selected fluids or have created mixtures from the " & LibraryName & " library but have changed to the " & AFTAppName & " Standard Library. These fluids and mixtures will be lost. Do you want to continue?"), MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+                        Result = ShowMessage(("You have selected fluids or have created mixtures from the " & LibraryName & " library but have changed to the " & AFTAppName & " Standard Library. These fluids and mixtures will be lost. Do you want to continue?"), MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
                         ' Returning here skips everything below, so the accuracy, fraction and
                         ' gamma settings are not written either.
                         If Result = DialogResult.No Then Cancelled = True : Return False
@@ -162,7 +162,7 @@ Partial Class AS_Fluid_GasUC
                         Cursor.Current = Cursors.Default
                         Dim LibraryName = "Chempak"
                         If (SaveSystemData.NumberOfProjectFluids > 0) Then LibraryName = If(SaveSystemData.ProjectFluid(1).FluidType = FluidDatabase.Chempak, "Chempak", "REFPROP")
-                        Result = ShowMessage(("You have selected fluids or have created mixtures from the " & LibraryName & " library but have changed to the " & AFTAppName & " Standard Library. These fluids and mixtures will be lost. Do you want to continue?"), MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+                        Result = ShowMessage(("You have selected fluids or have created mixtures from the " & LibraryName & " library but have changed to the " & AFTAppName & " Standard Library. These fluids and mixtures will be lost. Do you want to continue?"), MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
                         If Result = DialogResult.No Then Cancelled = True : Return False
                     End If
                 End If

@@ -154,7 +154,7 @@ Partial Class AS_GSCNumericalCtrlsUC
 
             Dresult = ShowMessage("Setting current window solution control preferences as the default will erase all previous user " _
                           & "default settings. Are you sure you want to change the user defaults?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me,
-                          CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                          HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
 
             If Dresult = DialogResult.Yes Then
 
@@ -259,7 +259,7 @@ Partial Class AS_GSCNumericalCtrlsUC
                     Msg.AppendLine()
                     Msg.AppendLine("Would you like goal seeking to be turned on right now?")
                     Answer = ShowMessage(Msg.ToString, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me,
-                                         CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                         HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
 
                     If Answer = DialogResult.Yes Then
                         FORMMDI.gscAccess = gscAccessEnum.gscAccessUse

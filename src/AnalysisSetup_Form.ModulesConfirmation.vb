@@ -54,7 +54,7 @@ Partial Public Class AnalysisSetup_Form
                 strMessage.AppendLine()
                 strMessage.AppendLine(NewMsg)
                 strMessage.AppendLine(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "Are you sure you want to deactivate these modules?", "", "", "", "", "", ""))
-                DeactivateModulesReply = ShowMessage(strMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+                DeactivateModulesReply = ShowMessage(strMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
                 ' False tells the caller to stop, and nothing is rebuilt or saved.
                 If DeactivateModulesReply = MsgBoxResult.No Then Return False
 
@@ -74,7 +74,7 @@ Partial Public Class AnalysisSetup_Form
                 strMessage.AppendLine(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "If you are not sure it is highly recommended you select 'No'.", "", "", "", "", "", ""))
                 ' Button2 makes No the default, because continuing may drop module data in every
                 ' scenario.
-                DeactivateModulesReply = ShowMessage(strMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing)
+                DeactivateModulesReply = ShowMessage(strMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing)
 
                 If DeactivateModulesReply = MsgBoxResult.No Then Return False
 

@@ -486,7 +486,7 @@ Friend Class Annotation_Form
         PromptString = PromptString & " Are you sure you want to change the annotation user defaults?"
 
         'If Confirm to overwrite user defaults then
-        If ShowMessage(PromptString, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0) = Windows.Forms.DialogResult.No Then
+        If ShowMessage(PromptString, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0) = Windows.Forms.DialogResult.No Then
 
             Exit Sub
         End If
@@ -572,7 +572,7 @@ Friend Class Annotation_Form
         If CHK_ShowTextBox.CheckState = 0 And CHK_ShowText.CheckState = 0 And CHK_ShowLine.CheckState = 0 Then
             ' At least one of border, text or line must be shown, or the note would draw nothing.
             PromptString = "Please select a text box, text or a line to show."
-            ShowMessage(PromptString, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(PromptString, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         Else
             ' Keeps a pending erase-output flag. Otherwise the model is marked changed without

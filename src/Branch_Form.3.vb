@@ -212,7 +212,7 @@ Partial Friend Class Branch_Form
 			' Answering Yes to the inconsistency message returns False before anything is copied
 			' into JctObj.
 			If Not FormJctObj.JBranch.SteadyTransientConsistent(FormJctObj, ErrorMessage, False) Then
-				If (ShowMessage(ErrorMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, NoTransient, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions)) = System.Windows.Forms.DialogResult.Yes) Then Exit Function
+				If (ShowMessage(ErrorMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, NoTransient, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions)) = System.Windows.Forms.DialogResult.Yes) Then Exit Function
 			End If
 		End If
 

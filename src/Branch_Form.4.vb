@@ -124,7 +124,7 @@ Partial Friend Class Branch_Form
             TempIndex = GetCustomCompIndex(TempName)
             ' An index of zero or less means the name was not found in the library.
             If TempIndex <= 0 Then
-                ShowMessage("Could not find specified custom junction type in user library.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                ShowMessage("Could not find specified custom junction type in user library.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                 LoadFlag = False
             Else
                 LoadDataFromCustomObj(TempIndex)

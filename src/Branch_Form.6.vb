@@ -607,7 +607,7 @@ Partial Friend Class Branch_Form
 
                 String_Renamed = "Only real numbers are allowed for loss factors."
                 String_Renamed = String_Renamed & " Please enter a new loss factor."
-                Call ShowMessage(String_Renamed, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
+                Call ShowMessage(String_Renamed, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
                 e.Cancel = True
                 Exit Sub
 
@@ -615,7 +615,7 @@ Partial Friend Class Branch_Form
 
                 String_Renamed = "Loss factors cannot be negative."
                 String_Renamed = String_Renamed & " Please enter a new loss factor."
-                Call ShowMessage(String_Renamed, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
+                Call ShowMessage(String_Renamed, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
                 e.Cancel = True
                 Exit Sub
 
@@ -647,7 +647,7 @@ Private Sub GRD_TransientData_FirstTransient_ValidateEdit(ByVal sender As System
 
             String_Renamed = "Only real numbers are allowed."
             String_Renamed = String_Renamed & " Please enter a new value."
-            Call ShowMessage(String_Renamed, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
+            Call ShowMessage(String_Renamed, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
             e.Cancel = True
             Exit Sub
 

@@ -472,7 +472,7 @@ Friend Class CAddLossMgr
                 End If
             Loop While LocalID < HighID - 1
             If TryCount = 0 Then
-                Call ShowMessage("There was an error obtaining a unique ID for the new loss. Cannot add the loss to the library.", MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                Call ShowMessage("There was an error obtaining a unique ID for the new loss. Cannot add the loss to the library.", MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                 LocalID = -1
             End If
         End If

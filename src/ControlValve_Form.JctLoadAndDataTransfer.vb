@@ -509,7 +509,7 @@ Skip:
                     If Answer = 0 Then
                         Msg = "The current custom junction is not included in the control valve list selected."
                         Msg = Msg & vbCrLf & "  " & CurrentText
-                        Call ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                        Call ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                         CMB_CustomList.SelectedIndex = 0
                     End If
                 Else

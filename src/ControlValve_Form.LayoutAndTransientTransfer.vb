@@ -481,7 +481,7 @@ Partial Friend Class ControlValve_Form
 		MsgString.AppendLine()
 		MsgString.AppendLine()
 		MsgString.Append("If area change losses are accounted for elsewhere, the valve ID should be left blank.")
-		ShowMessage(MsgString.ToString, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information, Me, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, CType(0, System.Windows.Forms.MessageBoxOptions))
+		ShowMessage(MsgString.ToString, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, CType(0, System.Windows.Forms.MessageBoxOptions))
 	End Sub
 
 	Private Sub BTN_SetJctCost_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SetJctCost.Click

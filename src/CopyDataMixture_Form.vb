@@ -85,7 +85,7 @@ Friend Class CopyDataMixture_Form
             ' An index of -1 means nothing is selected. Leaving DialogResult unset keeps the
             ' dialog open.
             If LST_Mixtures.SelectedIndex < 0 Then
-                Common_Mod.ShowMessage("You have not chosen a mixture yet.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, CType(0, System.Windows.Forms.MessageBoxOptions))
+                Common_Mod.ShowMessage("You have not chosen a mixture yet.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, CType(0, System.Windows.Forms.MessageBoxOptions))
                 Exit Sub
             End If
 

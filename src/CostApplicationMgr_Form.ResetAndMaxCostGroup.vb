@@ -326,7 +326,7 @@ Partial Friend Class CostApplicationMgr_Form
 		sPrompt = sPrompt & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to continue?"
 
 		Dim Msgresult As DialogResult = Common_Mod.ShowMessage( _
-			sPrompt, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+			sPrompt, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
 		' Any answer except No goes on to apply the change.
 		If Msgresult = DialogResult.No Then Exit Sub
 		
@@ -409,7 +409,7 @@ Partial Friend Class CostApplicationMgr_Form
 		sPrompt = sPrompt & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to continue?"
 
 		Dim Msgresult As DialogResult = Common_Mod.ShowMessage( _
-			sPrompt, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+			sPrompt, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
 		If Msgresult = DialogResult.No Then Exit Sub
 		
 		' Unlike copying current data, reset also runs for a single object.

@@ -1434,7 +1434,7 @@ EndForLoops:
                             .AppendLine()
                             .Append("The monetary unit of ").Append(linetemp).AppendLine(" was not found in your unit library.")
                         End With
-                        Common_Mod.ShowMessage(MessageText, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing)
+                        Common_Mod.ShowMessage(MessageText, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing)
                         CostUnitMultiplier = 1.0#
                     Else
                         CostUnitMultiplier = Convert_To_USDollars(linetemp)

@@ -284,7 +284,7 @@ Partial Friend Class CurveFit_Form
                         GRD_Data.Select(rw, cl)
                         ' The cell is selected before the modal message opens, so it is already
                         ' highlighted while the message is shown.
-                        ShowMessage(TStr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                        ShowMessage(TStr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                         ErrorsExist = True
                         ' The scan returns here so that only one message is shown, even when
                         ' several cells are bad.

@@ -406,7 +406,7 @@ Partial Friend Class CurveFit_Form
                             Case Else
                                 ValidateEditMessageText = "Only real numbers are allowed. " & "Please enter a new value."
                         End Select
-                        Call ShowMessage(ValidateEditMessageText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                        Call ShowMessage(ValidateEditMessageText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                         eventArgs.Cancel = True
                         Exit Sub
                     End If

@@ -556,7 +556,7 @@ Partial Friend Class DBCreate_Cost_Form
             aSb.Append(Chr(32), 6)
             aSb.Append(CMDialogErrorCheck(Err.Number))
 
-            ShowMessage(aSb.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(aSb.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 			Exit Sub
 		End If
 

@@ -596,7 +596,7 @@ Private Sub UpdatePipeMaterialCosts()
 					TempStr = "A cost item for the previous material was not added because " & TempStr
 
 					TempStr = TempStr & vbCrLf & vbCrLf & "Please reselect the previous material and reenter the data as needed."
-					ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+					ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 				End If
 
 			End If
@@ -662,15 +662,15 @@ Private Sub BTN_AddScaleTable_Click(ByVal eventSender As System.Object, ByVal ev
 		'tell the user if the name is not valid
 		If String.IsNullOrEmpty(TableName) Then
 			TempStr = "You did not enter a name for the table. Please enter a name."
-			ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+			ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 			IsValidName = False
 		ElseIf CommonStrings.EmptyString(TableName) Then
 			TempStr = "Invalid name. Please enter a different name."
-			ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+			ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 			IsValidName = False
 		ElseIf GroupIndex > 0 Then
 			TempStr = "That name already exists. Please enter a different name."
-			ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+			ShowMessage(TempStr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 			IsValidName = False
 		Else
 			IsValidName = True

@@ -403,7 +403,7 @@ ErrorPlaceAdd:
         Cursor.Current = Cursors.Default
         Dim MessageText As String = "Error adding custom component to library:" & vbCrLf &
             vbCrLf & ErrorToString(Err.Number)
-        Call ShowMessage(MessageText, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+        Call ShowMessage(MessageText, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
         ' Callers see -1 on this path and 0 on success.
         ErrorCode = -1
     End Sub
@@ -493,6 +493,6 @@ ErrorPlaceAdd:
         Cursor.Current = Cursors.Default
         Dim MessageText As String = "Error adding custom fluid to library:" & vbCrLf &
             vbCrLf & ErrorToString(Err.Number)
-        Call ShowMessage(MessageText, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+        Call ShowMessage(MessageText, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
     End Sub
 End Module

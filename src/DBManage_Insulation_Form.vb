@@ -108,13 +108,13 @@ Friend Class DBManage_Insulation_Form
         On Error Resume Next
         End If
         If LST_Insulation.SelectedIndex < 0 Then
-            ShowMessage("No Insulation is currently selected.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("No Insulation is currently selected.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
         ' The read-only block here applies only in EXE_Mode. Outside it, F10 toggles this button
         ' regardless of read-only state.
         If CustomInsulationObj(LST_Insulation.SelectedItem.Value).InsulationReadOnly And EXE_Mode Then
-            ShowMessage("Data for this Insulation cannot be changed because it is in a read-only file.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("Data for this Insulation cannot be changed because it is in a read-only file.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -152,11 +152,11 @@ Friend Class DBManage_Insulation_Form
         On Error Resume Next
         End If
         If LST_Insulation.SelectedIndex < 0 Then
-            ShowMessage("No Insulation is currently selected.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("No Insulation is currently selected.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
         If CustomInsulationObj(LST_Insulation.SelectedItem.Value).InsulationReadOnly Then
-            ShowMessage("Data for this Insulation cannot be changed because it is in a read-only file.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("Data for this Insulation cannot be changed because it is in a read-only file.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
         LST_Insulation_SelectedIndexChanged(LST_Insulation, New System.EventArgs())
@@ -177,7 +177,7 @@ Friend Class DBManage_Insulation_Form
             ' name that cleans down to empty is ignored without a message.
             If newInsulationName = LST_Insulation.Text Then
             ElseIf GetCustomInsulationIndex(newInsulationName) > 0 Then
-                ShowMessage("That name is already being used for a Insulation.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                ShowMessage("That name is already being used for a Insulation.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             ElseIf newInsulationName.Length > 0 Then
                 Dim InsulationName As String = CustomInsulationObj(LST_Insulation.SelectedItem.Value).Name
@@ -211,15 +211,15 @@ Friend Class DBManage_Insulation_Form
 
         If LST_Insulation.SelectedIndex < 0 Then
             Msg = "No Insulation is currently selected."
-            ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
         ElseIf CustomInsulationObj(LST_Insulation.SelectedItem.Value).InsulationReadOnly Then
             Msg = "This Insulation cannot be deleted because it is in a read-only file."
-            ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
         Else
             Dim msgSB As New System.Text.StringBuilder
             msgSB.Append("Deleting Insulation '").Append(LST_Insulation.Text).Append("' will remove from the user data file all data on this Insulation. Are sure you want to delete this Insulation?")
             Msg = msgSB.ToString()
-            Response = ShowMessage(Msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            Response = ShowMessage(Msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 
             If Response = DialogResult.Yes Then
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -255,7 +255,7 @@ Friend Class DBManage_Insulation_Form
 
         If LST_Insulation.SelectedIndex < 0 Then
             Dim msg As String = "No Insulation is currently selected."
-            ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
 
@@ -411,7 +411,7 @@ Friend Class DBManage_Insulation_Form
         If ErrorNum Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Dim msg As String = "Could not find Insulation in library."
-            ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
 

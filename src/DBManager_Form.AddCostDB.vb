@@ -37,7 +37,7 @@ Partial Friend Class DBManager_Form
         If FN = "None" Then Exit Sub
 
         If Not CommonFiles.FileExists(FN) Then
-            ShowMessage("The file you requested does not exist. Cost databases are created using the Cost Database Manager.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            ShowMessage("The file you requested does not exist. Cost databases are created using the Cost Database Manager.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         Else
             Dim i As Integer
             Dim IsMegaCostFile As Boolean
@@ -52,7 +52,7 @@ Partial Friend Class DBManager_Form
             ' both sides, so it ignores case.
             For i = 1 To NumCostDBs
                 If ToUpperAFT(CostDBFilename(i)) = ToUpperAFT(FN) Then
-                    ShowMessage("This cost database is already listed as available.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                    ShowMessage("This cost database is already listed as available.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                     Exit Sub
                 End If
             Next i
@@ -62,7 +62,7 @@ Partial Friend Class DBManager_Form
             ' A different file whose database name is already listed is also rejected, not only
             ' the same path.
             If GetDBIndex(DBName) > 0 Then
-                ShowMessage("This cost database is already listed as available.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage("This cost database is already listed as available.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 Exit Sub
             End If
 
@@ -91,7 +91,7 @@ Partial Friend Class DBManager_Form
             End If
 
             If Not IsCostFile Then
-                ShowMessage("This is not a valid cost database.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage("This is not a valid cost database.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 Exit Sub
             End If
 
@@ -134,7 +134,7 @@ Partial Friend Class DBManager_Form
             DBObj.ParseDBInfo(DBInfo, FN, False)
 
             If Not DBObj.IsValidDBFile(False) Then
-                ShowMessage("This is not a valid cost database. It does not contain any database sections.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage("This is not a valid cost database. It does not contain any database sections.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 DBObj = Nothing
                 Exit Sub
             End If
@@ -172,7 +172,7 @@ Partial Friend Class DBManager_Form
                     dbMessage.AppendLine("Do you want to add it also?")
                     CR = dbMessage.ToString
 
-                    If ShowMessage(CR, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions)) = DialogResult.No Then Exit Sub
+                    If ShowMessage(CR, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions)) = DialogResult.No Then Exit Sub
 
                     'Open engineering file and add it to list of available databases.
                     NumEngDBs = NumEngDBs + 1
@@ -205,7 +205,7 @@ Partial Friend Class DBManager_Form
                     dbMessage.AppendLine(EngDesc)
                     dbMessage.AppendLine("Please select the engineering database associated with this cost database.")
                     CR = dbMessage.ToString
-                    ShowMessage(CR, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                    ShowMessage(CR, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                     'A database manager version 5.0 database is being selected.
                     'See if the engineering database can be found on the engineering database list box.
                     'If the engineering database can be located, then add it to the connected engineering database.

@@ -75,7 +75,7 @@ Partial Module Dialog_Mod
             ' hourglass.
             Cursor.Current = Cursors.Default
             Dim msg As String = "Cannot create Superfiles with Demo Option " & ToSTR(DemoType) & "."
-            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             Exit Sub
         End If
         ' End ---------------------------------------------------------------------------------------------------------------------------
@@ -100,7 +100,7 @@ Partial Module Dialog_Mod
             errMsg.Append(" "c, 6)
             errMsg.AppendLine(CMDialogErrorCheck(Err.Number))
             'Display a message and exit this function
-            Call ShowMessage(errMsg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+            Call ShowMessage(errMsg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
 
         Else
@@ -439,7 +439,7 @@ Partial Module Dialog_Mod
                 msg.Append("Save changes to '" & svPrjName & "'?")
             End If
             'ask if model has been saved and if not, saves
-            choice = ShowMessage(msg, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button3, Nothing)
+            choice = ShowMessage(msg, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button3, Nothing)
 
             ' Button3 (Cancel) is the default, so pressing Enter abandons the open without saving
             ' or deleting anything.
@@ -515,7 +515,7 @@ Partial Module Dialog_Mod
         ' Graph printing is blocked only in Demo Option 1.
         If DemoType = 1 Then ' Demo Version-This is not to be printed
             Dim msg As String = "You cannot print graphs in Demo Option 1."
-            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             Exit Sub
 
         Else
@@ -546,7 +546,7 @@ Partial Module Dialog_Mod
 
         If DemoType = 1 Then ' Demo Type 1 message
             Dim msg As String = "You cannot print output in Demo Option 1."
-            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             Exit Sub
         Else ' demo type 0, 2, 3, 4 are all considered allowing a print OUTPUT option
             ' Output, graphs and input all pass 0 to SetBasicPrinterProperties. Only the Visual
@@ -583,7 +583,7 @@ Partial Module Dialog_Mod
             msg.AppendLine()
             msg.Append(" "c, 6)
             msg.AppendLine(CMDialogErrorCheck(Err.Number))
-            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
         End If
 
     End Sub
@@ -591,7 +591,7 @@ Partial Module Dialog_Mod
     Friend Sub PrintVisualResultsDialog()
         If DemoType = 1 Then ' Demo Type 1 message
             Dim msg As String = "You cannot print Visual Report window in Demo Option 1."
-            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Call ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             Exit Sub
         Else ' demo type 0, 2, 3, 4 are all considered allowing a print OUTPUT option
 

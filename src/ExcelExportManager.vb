@@ -308,7 +308,7 @@ Partial Friend Class ExcelExportManager
         ' The user's file location is saved here and restored in FinalizeBatchRun.
         BatchFileLocation = FileLocationType
         If Not AllOnSameSheet Then
-          Common_Mod.ShowMessage("For this option, you need to change your Excel Export Manager to export all items to the same sheet.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+          Common_Mod.ShowMessage("For this option, you need to change your Excel Export Manager to export all items to the same sheet.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
           SetupOK = False
         Else
           FileLocationType = 1

@@ -349,7 +349,7 @@ Partial Class ExcelExportManager_Form
                     ' XFD is the last column Excel allows. The result stays there rather than
                     ' growing to four letters.
                     If ReturnExcelNotation = "XFD" Then
-                        ShowMessage("Excel does not allow columns past ""XFD"".", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                        ShowMessage("Excel does not allow columns past ""XFD"".", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                         ReturnExcelNotation = "XFD"
                     Else
                         Dim FirstLetter As Char = ReturnExcelNotation.Chars(0) 'NOTE: based on syntax above, we are pulling from your return value, not the current value.
@@ -535,7 +535,7 @@ Partial Class ExcelExportManager_Form
                 End If
 
             Else
-                ShowMessage("No row is selected for moving.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage("No row is selected for moving.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             End If
         End With
 
@@ -574,7 +574,7 @@ Partial Class ExcelExportManager_Form
                 End If
 
             Else
-                ShowMessage("No row is selected for moving.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage("No row is selected for moving.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             End If
         End With
 

@@ -669,7 +669,7 @@ Partial Module FileIO_Mod
                                     MessageBoxButtons.OK,
                                     MessageBoxIcon.Warning,
                                     Nothing,
-                                    CType(-1, HelpSource.HelpEnum),
+                                    HelpSource.HelpEnum.None,
                                     MessageBoxDefaultButton.Button1,
                                     Nothing)
                         PathNameFound = False

@@ -54,7 +54,7 @@ ErrorExit:
             AnInputLine = "Error reading " & INI_FileName & " custom advanced solution control parameters. "
             AnInputLine = AnInputLine & AFTAppName & " default advanced solution control parameters were used."
             If Not String.IsNullOrEmpty(ErrLocation) Then AnInputLine = AnInputLine & vbCrLf & ErrLocation
-            ShowMessage(AnInputLine, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            ShowMessage(AnInputLine, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         End If
 
         FileClose(FileHandle)
@@ -216,7 +216,7 @@ ErrorExit:
             AnInputLine = "Error reading " & INI_FileName & " custom GSC preferences. "
             AnInputLine = AnInputLine & AFTAppName & " default GSC preferences were used."
             If Not String.IsNullOrEmpty(ErrLocation) Then AnInputLine = AnInputLine & vbCrLf & ErrLocation
-            ShowMessage(AnInputLine, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            ShowMessage(AnInputLine, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
 
             ' On a failed read only the global GSCData is reset to defaults. LocalUDT keeps
             ' whatever was loaded before the failure.

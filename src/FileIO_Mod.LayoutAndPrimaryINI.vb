@@ -242,7 +242,7 @@ GetDefaults:
                     ErrMsg = "Error reading " & INI_FileName & " Visual Preferences. "
                     ErrMsg = ErrMsg + AppName + " default preferences were used."
                     If Not String.IsNullOrEmpty(ErrLocation) Then ErrMsg = ErrMsg & vbCrLf & ErrLocation
-                    Call ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    Call ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     FileClose(f)
                 End If
 

@@ -34,7 +34,7 @@ Partial Friend Class GSCMgr_Form
 			'Changing default parameters for optimization
 			Dim MesgText As String = "Setting current window solution control preferences as the default will erase all previous user default settings. Are you sure you want to change the user defaults?"
 			' Any answer other than Yes leaves the stored user defaults and GSCData untouched.
-			MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+			MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 			If MesgBoxResult <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
 
 			Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -150,7 +150,7 @@ Partial Friend Class GSCMgr_Form
 		With GRD_Goals
 			If .Rows > 1 Then
 				Dim MesgText As String = "Delete all goals?"
-				MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 				If MesgBoxResult = DialogResult.Yes Then
 					' Setting Rows to 1 keeps only the header row.
 					.Rows = 1
@@ -171,7 +171,7 @@ Partial Friend Class GSCMgr_Form
 		With GRD_Variables
 			If .Rows > 1 Then
 				Dim MesgText As String = "Delete all variables?"
-				MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 				If MesgBoxResult = DialogResult.Yes Then
 					.Rows = 1
 				End If
@@ -195,7 +195,7 @@ Partial Friend Class GSCMgr_Form
 			' Row 0 is the header, so a data row must be selected.
 			If .Row > 0 Then
 				Dim MesgText As String = "Delete Row " & ToSTR(.Row) & "?"
-				MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 				If MesgBoxResult = DialogResult.Yes Then
 					.RemoveItem(.Row)
 					' Indices are reset after each single-row removal.
@@ -203,7 +203,7 @@ Partial Friend Class GSCMgr_Form
 				End If
 			Else
 				Dim MesgText As String = "No row is selected for deletion."
-				ShowMessage(MesgText, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				ShowMessage(MesgText, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 			End If
 
 			If .Rows >= 2 Then
@@ -220,14 +220,14 @@ Partial Friend Class GSCMgr_Form
 		With GRD_Variables
 			If .Row > 0 Then
 				Dim MesgText As String = "Delete Row " & ToSTR(.Row) & "?"
-				MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				MesgBoxResult = ShowMessage(MesgText, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 				If MesgBoxResult = DialogResult.Yes Then
 					.RemoveItem(.Row)
 					ResetGridIndices(GRD_Variables)
 				End If
 			Else
 				Dim MesgText As String = "No row is selected for deletion."
-				ShowMessage(MesgText, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				ShowMessage(MesgText, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 			End If
 
 			If .Rows >= 2 Then
@@ -248,10 +248,10 @@ Partial Friend Class GSCMgr_Form
 		With GRD_Goals
 			' Rows = 1 means only the header exists.
 			If .Rows = 1 Then
-				ShowMessage("Nothing to duplicate.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				ShowMessage("Nothing to duplicate.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 			' With several data rows, nothing is copied unless a row is selected.
 			ElseIf .Row = 0 And .Rows > 2 Then
-				ShowMessage("Please first select a row to duplicate.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				ShowMessage("Please first select a row to duplicate.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 			Else
 				Dim Dupe As Integer
 				' With exactly one data row and no selection, that row is duplicated. For example,
@@ -279,9 +279,9 @@ Partial Friend Class GSCMgr_Form
 	Private Sub BTN_DuplicateVariable_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_DuplicateVariable.Click
 		With GRD_Variables
 			If .Rows = 1 Then
-				ShowMessage("Nothing to duplicate.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				ShowMessage("Nothing to duplicate.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 			ElseIf .Row = 0 And .Rows > 2 Then
-				ShowMessage("Please first select a row to duplicate.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, Nothing)
+				ShowMessage("Please first select a row to duplicate.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, Nothing)
 			Else
 				Dim Dupe As Integer
 				' With exactly one data row and no selection, that row is duplicated.

@@ -150,7 +150,7 @@ Friend Class General_ProgressBar_Form
         End If
 
         Dim tmpANS As System.Windows.Forms.DialogResult
-        tmpANS = Common_Mod.ShowMessage("Cancelling the import process will clear all progress and remove imported components from the workspace. Do you want to continue?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+        tmpANS = Common_Mod.ShowMessage("Cancelling the import process will clear all progress and remove imported components from the workspace. Do you want to continue?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         If tmpANS = System.Windows.Forms.DialogResult.Yes Then
             ' Set before Close so the caller can still read it afterwards.
             Cancelled = True

@@ -1522,7 +1522,7 @@ Friend Module GlobalDeclarations
                         errorText = errorText & AppName & " default preferences were used."
                         If Not String.IsNullOrEmpty(errLocation) Then errorText = errorText & vbCrLf & errLocation
                         FileClose(fileNumber)
-                        Common_Mod.ShowMessage(errorText, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                        Common_Mod.ShowMessage(errorText, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                     End If
                     ' Defaults are loaded before Write_INI, so the new section holds default
                     ' values rather than whatever was in memory.
@@ -1619,7 +1619,7 @@ Friend Module GlobalDeclarations
                 ' Inside this Catch block, Err.Number and Err.Description describe the exception
                 ' just caught.
                 errorText = "Error updating initialization file sizing preferences. User updates not made. Error #" & CommonStrings.ToSTR(Err.Number) & ": " & Err.Description
-                Common_Mod.ShowMessage(errorText, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                Common_Mod.ShowMessage(errorText, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 ' The streams can still be open if the failure came before the Close calls above.
                 If writer IsNot Nothing Then writer.Close()
                 If reader IsNot Nothing Then reader.Close()

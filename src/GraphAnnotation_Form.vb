@@ -284,7 +284,7 @@ Friend Class GraphAnnotation_Form
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Dim resp As DialogResult
         ' Button1 (Yes) is the default, so Enter confirms the delete.
-        resp = ShowMessage("Are you sure you want to delete this annotation?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+        resp = ShowMessage("Are you sure you want to delete this annotation?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         If resp = Windows.Forms.DialogResult.Yes Then
             FORMGraph.GRA_Data.Annotations.Remove(CurrentLabel)
             CurrentLabel = Nothing

@@ -306,7 +306,7 @@ Partial Friend Class GraphData_Form
 
       If NumGraphAnnotationsSelected() > 1 Then
         If ShowMessage("More than one Graph Annotation is selected. New definition will be applied to all. Continue?", MessageBoxButtons.YesNo,
-                       MessageBoxIcon.Question, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1,
+                       MessageBoxIcon.Question, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1,
                        Nothing, CType(0, MessageBoxOptions)) = DialogResult.No Then
           ' Returning here leaves the selected annotations unchanged.
           Return False 'exit
@@ -323,7 +323,7 @@ Partial Friend Class GraphData_Form
         Do While AFTGraphInstruction_Standard.Parameters.Count <> 1
           If ShownAlready = False Then
             ShowMessage("The selected Graph List Item is specified with more than one parameter (stacked graph). The extra parameter(s) will not be shown.", MessageBoxButtons.OK, MessageBoxIcon.Information,
-                        FORMWorkspace, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                        FORMWorkspace, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             ShownAlready = True
           End If
           AFTGraphInstruction_Standard.Parameters.RemoveAt(AFTGraphInstruction_Standard.Parameters.Count - 1)

@@ -334,7 +334,7 @@ Partial Friend Class GraphData_Form
             Case formusageEnum.formusageTransientWHForceData
                 HelpMessage = "Plots the force data for selected force sets as they vary with time. Select the force sets you want to plot from the list. The force sets available are those defined in the Transient Control window."
         End Select
-        ShowMessage(HelpMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+        ShowMessage(HelpMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
     End Sub
 
     Private Sub BTN_RemoveJunction_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_TransientJunctionsRemoveJunction.Click

@@ -75,7 +75,7 @@ Partial Friend Class GraphList_Form
                 graph.saveGraph(sErrorMessage)
             End If
         Catch ex As Exception
-            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         End Try
 
         ' Cleanup runs even after a failure, because the Catch above handles every exception.
@@ -167,7 +167,7 @@ Partial Friend Class GraphList_Form
             canform.Close()
         Catch ex As Exception
             If canform IsNot Nothing Then canform.Close()
-            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         End Try
 
         ' Reached after any failure in the loop too, because the Catch handles every exception.
@@ -205,7 +205,7 @@ Partial Friend Class GraphList_Form
             ' The user is asked only when at least one open graph has unsaved changes. Unchanged
             ' open graphs are closed without a prompt.
             If graphsChanged And Prompt = True Then
-                doitresult = ShowMessage("This operation will reload one or more open Graphs and discard the changes for those graphs.  Do you want to proceed?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                doitresult = ShowMessage("This operation will reload one or more open Graphs and discard the changes for those graphs.  Do you want to proceed?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 If doitresult = Windows.Forms.DialogResult.Yes Then
                     'do nothing
                 Else
@@ -231,7 +231,7 @@ Partial Friend Class GraphList_Form
 
     Public Function MenuDeleteAll() As Boolean
         Try
-            Dim doitresult As DialogResult = ShowMessage("This operation will delete all the Graph Items in the selected Folder.  Do you want to proceed?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Dim doitresult As DialogResult = ShowMessage("This operation will delete all the Graph Items in the selected Folder.  Do you want to proceed?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
 
             If doitresult = Windows.Forms.DialogResult.Yes Then
                 ' Deletion is already confirmed, so open tabs of this folder are closed without a

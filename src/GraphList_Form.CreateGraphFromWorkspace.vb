@@ -262,7 +262,7 @@ Partial Friend Class GraphList_Form
                 Dim mystring As New Text.StringBuilder
                 mystring.Append("You have selected ").Append(DataGraphSet.List1.Count).Append(" items to graph. Selecting too many items might result in a longer wait time. Do you want to continue?")
                 If ShowMessage(mystring,
-                                     MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing) = DialogResult.No Then
+                                     MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing) = DialogResult.No Then
                     Exit Sub
                 End If
             End If

@@ -633,7 +633,7 @@ Partial Module Graphics
                 Dim MsgStr As String = "System has exceeded available memory. Cannot complete the copy operation."
                 MsgStr += ControlChars.NewLine & ControlChars.NewLine & "Do you want to see suggestions to resolve this issue?"
 
-                Dim Result As DialogResult = ShowMessage(MsgStr, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                Dim Result As DialogResult = ShowMessage(MsgStr, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 
                 If Result = DialogResult.Yes Then
 
@@ -654,7 +654,7 @@ Partial Module Graphics
                         MsgStr += ControlChars.NewLine & ControlChars.NewLine & " - Narrow the time range for this transient graph."
                     End If
 
-                    ShowMessage(MsgStr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    ShowMessage(MsgStr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 
                 End If
 

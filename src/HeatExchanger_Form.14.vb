@@ -560,7 +560,7 @@ finished:
                 If Not IsNumeric(.EditText) Then
                     message = "Only real numbers are allowed."
                     message = message & " Please enter a new value."
-                    ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum),
+                    ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None,
                                 MessageBoxDefaultButton.Button1, Nothing, 0)
                     eventArgs.Cancel = True
                     Exit Sub

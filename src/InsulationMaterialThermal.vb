@@ -252,7 +252,7 @@ Friend Class InsulationMaterialThermal
                                     ' comes out as 0.
                                     AllDataOK = False
                                     endKey = "No thermal conductivity data exists for the " & .Name & " pipe material. Without this data, the heat transfer calculations will not be accurate. Please enter the appropriate values in the Pipe Material Library or in the pipes directly."
-                                    ShowMessage(endKey, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                    ShowMessage(endKey, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                     For i = 1 To mvarNumConductivityCurveFitConsts(mvarNumMaterials)
                                         mvarConductivityCurveFitConstant(i - 1, mvarNumMaterials) = 0
                                     Next
@@ -287,7 +287,7 @@ Friend Class InsulationMaterialThermal
                                         Else
                                             AllDataOK = False
                                             endKey = "No thermal conductivity data exists for the " & .Name & " insulation material. Without this data, the heat transfer calculations will not be accurate. Please enter the appropriate values in the Insulation Material Library or in the pipes directly."
-                                            ShowMessage(endKey, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                            ShowMessage(endKey, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                             For i = 1 To mvarNumConductivityCurveFitConsts(mvarNumMaterials)
                                                 mvarConductivityCurveFitConstant(i - 1, mvarNumMaterials) = 0
                                             Next

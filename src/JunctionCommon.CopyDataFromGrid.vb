@@ -117,7 +117,7 @@ Partial Friend Class JunctionCommon
 								' grid, those units already match the source. The outlet value is
 								' copied even when the warning shows.
 								If Not mvarElevationUnits = .ElevationUnits.Trim Then _
-								  ShowMessage("There is an inconsistent units for the outlet elevation at junction J" & ToSTR(Number), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+								  ShowMessage("There is an inconsistent units for the outlet elevation at junction J" & ToSTR(Number), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 							End If
 						Case jctcomlistItems.jctcomlistUseInElev
 							If SourceJct.JctType = 2 Then

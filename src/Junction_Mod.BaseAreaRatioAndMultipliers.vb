@@ -428,7 +428,7 @@ Partial Module Junction_Mod
 
             If .Col + TotalColumns - 1 > Grid1.Cols - 1 Then
 
-                ShowMessage("The clipboard has more columns than the grid where it is being pasted. Please reselect the data to paste.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage("The clipboard has more columns than the grid where it is being pasted. Please reselect the data to paste.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
 
             Else
 
@@ -596,7 +596,7 @@ Partial Module Junction_Mod
         If Err.Number <> 0 Then
             ErrMessage = "The following error occurred while opening file:" & vbCrLf & vbCrLf
             ErrMessage = ErrMessage & "".PadLeft(6) & CMDialogErrorCheck(Err.Number)
-            ShowMessage(ErrMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            ShowMessage(ErrMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             Exit Sub
         End If
 
@@ -665,7 +665,7 @@ Partial Module Junction_Mod
                 ErrMessage.Append("must be filled in. A multiplier of '1' is then entered next to the ").Append(BaseText).Append(" which is to act as ")
                 ErrMessage.Append("the base ").Append(BaseText).Append(". All remaining multipliers will be calculated based on this ").Append(BaseText).AppendLine(".")
 
-                ShowMessage(ErrMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+                ShowMessage(ErrMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
             Else
                 For RowIndex = 1 To .Rows - 1
                     If RowIndex <> BaseRowIndex Then

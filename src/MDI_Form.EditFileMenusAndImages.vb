@@ -44,7 +44,7 @@ Partial Friend Class MDI_Form
         ' with no sizing mode offers GSC data and results; an active sizing mode offers pipe sizes
         ' and results.
         If (FORMMDI.gscAccess <> gscAccessEnum.gscAccessUse) And (FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNone Or FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeUnavailable) Then
-            Response = ShowMessage("Save the current results as the new initial guesses?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Response = ShowMessage("Save the current results as the new initial guesses?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             If Response = DialogResult.Yes Then
                 SolveMod.SaveResultsAsInitialGuess(False)
             End If
@@ -113,7 +113,7 @@ Partial Friend Class MDI_Form
                     ' At level 4 the optimum holds continuous diameters, so the user must confirm
                     ' before they overwrite the pipe sizes.
                     If OptimizationData.OptimizeLevel = 4 Then
-                        Response = ShowMessage("The current optimum is for continuous pipe sizes only. Are you sure you want to transfer the continuous pipe diameters?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                        Response = ShowMessage("The current optimum is for continuous pipe sizes only. Are you sure you want to transfer the continuous pipe diameters?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                         If Response = DialogResult.No Then Exit Sub
                     End If
                     ' Pipes are indexed from 1 to MaxPipeIndex, so index 0 is never touched.
@@ -167,7 +167,7 @@ Partial Friend Class MDI_Form
                     Message.AppendLine()
                     ' The error text is indented by six spaces under the heading line.
                     Message.Append(" "c, 6).AppendLine(Workspace_Mod.CMDialogErrorCheck(Err.Number))
-                    ShowMessage(Message.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                    ShowMessage(Message.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 End If
             End If
         End If

@@ -196,7 +196,7 @@ Partial Module Optimization_Mod
                         ' A HelpTopic of -1 means no earlier check has set one, so the first check
                         ' that finds a problem picks the help topic. The common size check sets it
                         ' without testing because it is the first check.
-                        If .HelpTopic = CType(-1, HelpSource.HelpEnum) Then
+                        If .HelpTopic = HelpSource.HelpEnum.None Then
                             .HelpTopic = HelpSource.HelpEnum.Pipe_Size_Range_Set_Definition
                         End If
 
@@ -375,7 +375,7 @@ Partial Module Optimization_Mod
                         Next
                     End If
 
-                    If .HelpTopic = CType(-1, HelpSource.HelpEnum) Then
+                    If .HelpTopic = HelpSource.HelpEnum.None Then
                         .HelpTopic = HelpSource.HelpEnum.Using_Cost_Databases
                     End If
 
@@ -475,7 +475,7 @@ Partial Module Optimization_Mod
                                 Next
                             End If
 
-                            If .HelpTopic = CType(-1, HelpSource.HelpEnum) Then
+                            If .HelpTopic = HelpSource.HelpEnum.None Then
                                 .HelpTopic = HelpSource.HelpEnum.Cost_Database_Overview
                             End If
 
@@ -707,7 +707,7 @@ Partial Module Optimization_Mod
                         Next
                     End If
 
-                    If .HelpTopic = CType(-1, HelpSource.HelpEnum) Then
+                    If .HelpTopic = HelpSource.HelpEnum.None Then
                         .HelpTopic = HelpSource.HelpEnum.Maximum_Cost_Group
                     End If
 
@@ -820,7 +820,7 @@ Partial Module Optimization_Mod
                         Next
                     End If
 
-                    If .HelpTopic = CType(-1, HelpSource.HelpEnum) Then
+                    If .HelpTopic = HelpSource.HelpEnum.None Then
                         .HelpTopic = HelpSource.HelpEnum.Maximum_Cost_Group
                     End If
 

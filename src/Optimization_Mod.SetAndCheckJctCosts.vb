@@ -423,7 +423,7 @@ Partial Module Optimization_Mod
             If ShowInfoForm Then
                 With GenInfoForm
                     ' The help topic is set only if none was chosen yet.
-                    If (.HelpTopic = CType(-1, HelpSource.HelpEnum)) Then .HelpTopic = HelpSource.HelpEnum.Database_Manager
+                    If (.HelpTopic = HelpSource.HelpEnum.None) Then .HelpTopic = HelpSource.HelpEnum.Database_Manager
                     .Text = "Insufficient Junction Cost Data"
                     .LBL_Header.Text = "The following junction names do not have the required cost data:"
                     .LBL_Question.Text = "Do you want to continue without costs for these items?"

@@ -313,7 +313,7 @@ Partial Friend Class OptionsWkspColors_UC
                 msg.AppendLine("The following error occurred while selecting fonts:")
                 msg.AppendLine()
                 msg.Append(" "c, 6).Append(CMDialogErrorCheck(Err.Number))
-                ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+                ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
             End If
         End Try
     End Sub

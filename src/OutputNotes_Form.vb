@@ -97,7 +97,7 @@ Public Class OutputNotes_Form
 
         If Me.currentId > -1 Then
 
-            ShowMessage(OutputNotesMgr.NoteSelect(Me.currentId).ToString, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            ShowMessage(OutputNotesMgr.NoteSelect(Me.currentId).ToString, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
         End If
 
     End Sub

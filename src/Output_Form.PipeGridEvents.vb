@@ -463,7 +463,7 @@ Partial Friend Class Output_Form
                     'first two columns
                     Common_Mod.ShowMessage( _
     "Max and min time units are the same as the units on the Simulation Duration panel in Analysis Setup and cannot be changed here.",
-    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 Else
                     Dim ChangeUnits As New ChangeUnits_Form
                     With ChangeUnits

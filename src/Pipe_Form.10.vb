@@ -787,7 +787,7 @@ Partial Friend Class Pipe_Form
             ElseIf belowMinNumber Then
                 ValMsg = "Value must be greater than zero."
             End If
-            Common_Mod.ShowMessage(ValMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Common_Mod.ShowMessage(ValMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             ' Cancelling rejects the edit, so the cell keeps its previous value.
             eventArgs.Cancel = True
         End If

@@ -356,7 +356,7 @@ Partial Friend Class Pipe_Form
 
                             If dInner >= dOuter Then
                                 message = "Outer Pipe inner diameter must be greater than the Inner Pipe outer diameter."
-                                Call ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                Call ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                 Exit Sub
 
                             End If

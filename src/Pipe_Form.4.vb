@@ -68,7 +68,7 @@ Partial Friend Class Pipe_Form
 								Case 1 'Material Library
 									If Not PipeMaterialList(c).DataExists(CondApproxIndex.pipeConduct) Then
 										strMsg = "No conductivity data exist for this pipe material. Use the tools in the Pipe Material Library to add conductivity data."
-										ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+										ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 										' Without conductivity data the source falls back to User
 										' Specified rather than keeping a library choice with
 										' nothing behind it.
@@ -98,7 +98,7 @@ Partial Friend Class Pipe_Form
 									' and type have no insulation data sets.
 									If PipeMaterialList(c).PipeSize(N).PipeType(T).NumInsulationDataSets(-1, -1) = 0 Then
 										strMsg = "No insulation data sets exist for this pipe material. Use the tools in the Pipe Material Library to create an insulation data set."
-										ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+										ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 										.TextMatrix(eventArgs.Row, eventArgs.Col) = KSourceText(0)
                                         SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, eventArgs.Row, 3)
 									Else
@@ -109,7 +109,7 @@ Partial Friend Class Pipe_Form
 								Case 2 'Insulation Library
 									If NumCustomInsulations = 0 Then
 										strMsg = "No insulation custom data exists. Use the tools on the Library menu to create an insulation library."
-										ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+										ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 										.TextMatrix(eventArgs.Row, eventArgs.Col) = KSourceText(0)
                                         SetGridCellAlignment(GRD_HeatTransfer, TextAlignEnum.LeftCenter, eventArgs.Row, 3)
 									Else
@@ -358,7 +358,7 @@ Partial Friend Class Pipe_Form
 				ElseIf NotRealPositive Then
 					strMsg = "Thickness value must be greater than zero."
 				End If
-                Call ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                Call ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 				Cancel = True
 				' Focus returns to the field with all of its text selected so the value can be
 				' retyped.

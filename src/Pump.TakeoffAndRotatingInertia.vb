@@ -584,7 +584,7 @@ Partial Friend Class Pump
                 If UpstreamPipeIndex > 0 Then
                     Density_lbm_ft3 = PipeObj(UpstreamPipeIndex).FluidDensity * Units_Mod.GetConversionFactor(8, PipeObj(UpstreamPipeIndex).FluidDensityUnits, "lbm/ft3")
                 ElseIf ShowMessages Then
-                    ShowMessage("At least one connecting pipe is required to enter 4Q data with variable fluid properties.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                    ShowMessage("At least one connecting pipe is required to enter 4Q data with variable fluid properties.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 End If
             Else
                 Density_lbm_ft3 = ComponentData.SystemData.Density * Units_Mod.GetConversionFactor(8, ComponentData.SystemData.DensityUnits, "lbm/ft3")

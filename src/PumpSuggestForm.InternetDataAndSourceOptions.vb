@@ -323,7 +323,7 @@ Partial Friend Class PumpSuggestForm
 		' Leaving the Internet source discards its pumps, so the user is asked only when some are
 		' listed.
 		If RecentDatabase = dbmSourceDBType.dbmSourceInternet And NumValidDBPumps > 0 Then
-			Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+			Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
 			If Response = System.Windows.Forms.DialogResult.No Then
 				' Declining re-checks the Internet button, leaving the previous source and
 				' RecentDatabase unchanged.
@@ -364,7 +364,7 @@ Partial Friend Class PumpSuggestForm
 		If RecentDatabase = dbmSourceDBType.dbmSourceAllConnected Then Exit Sub
 		
 		If RecentDatabase = dbmSourceDBType.dbmSourceInternet And NumValidDBPumps > 0 Then
-			Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+			Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
 			If Response = System.Windows.Forms.DialogResult.No Then
 				Me.OPT_SourceDBType_Internet.Checked = True
 				Exit Sub
@@ -398,7 +398,7 @@ Partial Friend Class PumpSuggestForm
         If RecentDatabase = dbmSourceDBType.dbmSourceAvailable Then Exit Sub
 
         If RecentDatabase = dbmSourceDBType.dbmSourceInternet And NumValidDBPumps > 0 Then
-            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
             If Response = System.Windows.Forms.DialogResult.No Then
                 Me.OPT_SourceDBType_Internet.Checked = True
                 Exit Sub
@@ -435,7 +435,7 @@ Partial Friend Class PumpSuggestForm
         If RecentDatabase = dbmSourceDBType.dbmSourceInternet Then Exit Sub
 
         If RecentDatabase = dbmSourceDBType.dbmSourceInternet And NumValidDBPumps > 0 Then
-            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
             If Response = System.Windows.Forms.DialogResult.No Then
                 Me.OPT_SourceDBType_Internet.Checked = True
                 Exit Sub
@@ -473,7 +473,7 @@ Partial Friend Class PumpSuggestForm
         If RecentDatabase = dbmSourceDBType.dbmSourceUser Then Exit Sub
 
         If RecentDatabase = dbmSourceDBType.dbmSourceInternet And NumValidDBPumps > 0 Then
-            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
             If Response = System.Windows.Forms.DialogResult.No Then
                 Me.OPT_SourceDBType_Internet.Checked = True
                 Exit Sub
@@ -511,7 +511,7 @@ Partial Friend Class PumpSuggestForm
         If RecentDatabase = dbmSourceDBType.dbmSourceOtherExt Then Exit Sub
 
         If RecentDatabase = dbmSourceDBType.dbmSourceInternet And NumValidDBPumps > 0 Then
-            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+            Dim Response As System.Windows.Forms.DialogResult = ShowMessage("All displayed Internet pumps will be erased if you change libraries. Continue to change libraries?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
 
             If Response = System.Windows.Forms.DialogResult.No Then
                 Me.OPT_SourceDBType_Internet.Checked = True

@@ -75,7 +75,7 @@ Partial Friend Class PumpSuggestForm
                     MsgString.Append("The following error occurred while selecting library:")
                     MsgString.AppendLine()
                     MsgString.Append(" "c, 6).AppendLine(CMDialogErrorCheck(Err.Number))
-                    ShowMessage(MsgString, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+                    ShowMessage(MsgString, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
                     Exit Sub
                 End If
 
@@ -107,7 +107,7 @@ Partial Friend Class PumpSuggestForm
                 ' are cleared before anything is read from it.
                 If TempSourceDBObj.IsValidDBFile(False) = False Then
                     ErrString = "This is not a valid engineering library. It does not contain any library sections."
-                    ShowMessage(ErrString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                    ShowMessage(ErrString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                     Call ClearSourceDBInfo()
                     TempSourceDBObj = Nothing
                     Exit Sub

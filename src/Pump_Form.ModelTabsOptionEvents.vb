@@ -32,7 +32,7 @@ Partial Friend Class Pump_Form
         ' cleared and the category is not changed here.
         If FormJctObj.JPump.NumConfigs > 0 Then
           ' Button2 (No) is the default, so pressing Enter does not wipe the configs.
-          Dim response As DialogResult = ShowMessage("This will clear the curve data. Do you want to continue?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+          Dim response As DialogResult = ShowMessage("This will clear the curve data. Do you want to continue?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
           If response = DialogResult.Yes Then
             FormJctObj.JPump.ClearConfigs()
             ShowConfigCombos(False)

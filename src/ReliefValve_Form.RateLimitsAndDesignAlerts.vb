@@ -246,27 +246,27 @@ Partial Friend Class ReliefValve_Form
                                 ' From 80, entering 80 or 90 is rejected and 60 is accepted.
                                 If CommonNumbers.CSingle(.EditText, False, False) >= CommonNumbers.CSingle(.TextMatrix(e.Row, 0), False, False) Then
                                     Msg = "The To Percent value must be less than the From Percent value.  Please enter a new value."
-                                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                     e.Cancel = True
                                     Exit Sub
                                 End If
                                 If CommonNumbers.CSingle(.EditText, False, False) <= 0 Then
                                     Msg = "The Percentage values entered must be greater than zero. Please enter a new value."
-                                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                     e.Cancel = True
                                     Exit Sub
                                 End If
                             Case 2
                                 If CommonNumbers.CSingle(.EditText, False, False) <= 0 Then
                                     Msg = "The closing rates must be greater than zero. Please enter a new value."
-                                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                     e.Cancel = True
                                     Exit Sub
                                 End If
                             Case 3
                                 If CommonNumbers.CSingle(.EditText, False, False) <= 0 Then
                                     Msg = "The opening rates must be greater than zero. Please enter a new value."
-                                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                     e.Cancel = True
                                     Exit Sub
                                 End If
@@ -275,7 +275,7 @@ Partial Friend Class ReliefValve_Form
                         End Select
                     Else
                         Msg = "Only real numbers are allowed.  Please enter a new value."
-                        ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                        ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                         e.Cancel = True
                         Exit Sub
                     End If
@@ -561,7 +561,7 @@ Partial Friend Class ReliefValve_Form
                 ' reset before leaving.
                 If tIndex <= 0 Then
                     Msg = "Could not find specified custom junction type in user library."
-                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                     LoadFlag = False
                     Exit Sub
                 End If

@@ -66,7 +66,7 @@ Partial Friend Class Screen_Form
             sTxt = GRD_Constants.GetData(i, 1)
             If Not String.IsNullOrEmpty(sTxt) Then
                 If GRD_Constants.GetData(i, 0) IsNot Nothing AndAlso GRD_Constants.GetData(i, 0).ToString <> "" AndAlso Double.TryParse(sTxt, 0) = False Then
-                    ShowMessage("Only real numbers are allowed for constants.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                    ShowMessage("Only real numbers are allowed for constants.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                     ErrorsExist = True
                     ' Stops at the first bad entry, so only one message shows. ErrorsExist is only
                     ' ever set to True, so the caller must start it as False.

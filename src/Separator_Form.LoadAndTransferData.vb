@@ -325,7 +325,7 @@ ErrorHandler:
 		Next NS
 		
 		If NumMissing > 0 Then
-			Call ShowMessage("There were some species that are no longer listed in Fluid Properties and will be removed.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
+			Call ShowMessage("There were some species that are no longer listed in Fluid Properties and will be removed.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
 		End If
 		
 		Call ClearOptions(FRM_Optimize)
@@ -416,12 +416,12 @@ ErrorHandler:
 					.EditText = "0"
 				Else
 					If Not Double.TryParse(.EditText, Nothing) Then
-						Call ShowMessage("Only real numbers are allowed for flowrate. Please enter a new flowrate.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
+						Call ShowMessage("Only real numbers are allowed for flowrate. Please enter a new flowrate.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
 						eventArgs.Cancel = True
 						Exit Sub
 					End If
 					If CSingle(.EditText, False, False) <= 0 And eventArgs.Col = 3 Then
-						Call ShowMessage("Flowrates cannot be zero or negative. Please enter a new flowrate.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
+						Call ShowMessage("Flowrates cannot be zero or negative. Please enter a new flowrate.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
 						eventArgs.Cancel = True
 						Exit Sub
 					End If

@@ -105,7 +105,7 @@ Friend Class SizingCandidateSets_UC
         If NumPipesUsing > 0 Then
             Dim frm As New General_Info_Form
             With frm
-                If .HelpTopic = CType(-1, HelpSource.HelpEnum) Then
+                If .HelpTopic = HelpSource.HelpEnum.None Then
                     .HelpTopic = HelpSource.HelpEnum.Pipe_Size_Range_Set_Definition
                 End If
                 .Text = "Delete Common Size Group"
@@ -179,7 +179,7 @@ Friend Class SizingCandidateSets_UC
             msgstring.AppendLine("The following error occurred while opening data file:")
             msgstring.AppendLine()
             msgstring.Append(" ", 6).AppendLine(Workspace_Mod.CMDialogErrorCheck(Err.Number))
-            ShowMessage(msgstring, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage(msgstring, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         End If
         Dim DataTypeFileName As String = FORMMDI.CMDialogOpen.FileName
@@ -191,7 +191,7 @@ Friend Class SizingCandidateSets_UC
         ' set is read.
         NEWFindHeading(FileNumber, "[PIPE SIZE RANGES]", FileStatus, False, False)
         If FileStatus <> 0 Then
-            ShowMessage("This is not a valid Candidate Set file.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("This is not a valid Candidate Set file.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             FileClose(FileNumber)
             Exit Sub
         End If
@@ -226,7 +226,7 @@ Friend Class SizingCandidateSets_UC
             NewName = .TXT_Name.Text.Trim()
             For i = 1 To NumberOfProjectPipeSizeRanges
                 If i <> CInt(GRD_CandidateSets.RowData(localrow)) AndAlso PipeSizeRange(i).Name = NewName Then
-                    ShowMessage("A Candidate Set with the name " & NewName & " already exists.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    ShowMessage("A Candidate Set with the name " & NewName & " already exists.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     Exit Sub
                 End If
             Next i
@@ -309,7 +309,7 @@ Friend Class SizingCandidateSets_UC
             msgstring.AppendLine("The following error occurred while saving data:")
             msgstring.AppendLine()
             msgstring.Append(" ", 6).AppendLine(Workspace_Mod.CMDialogErrorCheck(Err.Number))
-            ShowMessage(msgstring, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage(msgstring, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         End If
 
@@ -1008,7 +1008,7 @@ Friend Class SizingCandidateSets_UC
                 ' apart.
                 If PipeSizeRange(iSet).Name = .TXT_Name.Text.Trim() Then
                     DefaultName = "A Candidate Set with the name " & .TXT_Name.Text & " already exists."
-                    ShowMessage(DefaultName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    ShowMessage(DefaultName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     Exit Sub
                 End If
             Next

@@ -22,7 +22,7 @@ Friend Class SizingComSizeGroup_UC
         Dim DlgGroupMgr As New GroupMgr_Form
         ' The group manager opens only when at least one pipe or junction exists.
         If MaxPipeIndex + MaxJctIndex = 0 Then
-            Call ShowMessage("There are no pipes or junctions for a group.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            Call ShowMessage("There are no pipes or junctions for a group.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Exit Sub
         End If
         Call DlgGroupMgr.SetUpGroupManagerForm(True, Group_Cls.grouptypeEnum.grouptypeCommonSize)

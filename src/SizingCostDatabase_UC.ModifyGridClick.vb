@@ -53,7 +53,7 @@ Partial Class SizingCostDatabase_UC
                     Dim caption As String = "Applying multipliers to the group will clear any multiplier data on the group pipes. Do you want to continue?"
                     Dim theDialogResult As Windows.Forms.DialogResult
 
-                    theDialogResult = Common_Mod.ShowMessage(caption, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    theDialogResult = Common_Mod.ShowMessage(caption, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 
                     If theDialogResult = Windows.Forms.DialogResult.Yes Then
                         Dim cELevDataValue As Single
@@ -134,7 +134,7 @@ Partial Class SizingCostDatabase_UC
                     ApplyAllDurCheckStates(CommonControls.GetGridCellDataInteger(GRD_DBModify, mouseRow, 0)) = CheckEnum.Checked
                     Dim caption As String = "Applying service duration to the group will clear any service duration data on the group pipes. Do you want to continue?"
                     Dim theDialogResult As Windows.Forms.DialogResult
-                    theDialogResult = Common_Mod.ShowMessage(caption, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    theDialogResult = Common_Mod.ShowMessage(caption, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 
                     If theDialogResult = Windows.Forms.DialogResult.Yes Then
                         If .RowData(mouseRow) = dbGRDModifyPipeRowTypeEnum.rowNoCostGroup Then

@@ -242,7 +242,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     message.AppendLine("The following error occurred while opening data file:")
                     message.AppendLine()
                     message.Append(" "c, 6).AppendLine(CMDialogErrorCheck(Err.Number))
-                    ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+                    ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
                     Exit Sub
                 End If
 
@@ -260,7 +260,7 @@ Partial Friend Class SizingDesignRequirements_UC
             ' returning because this path skips the normal close.
             If ReadStatus <> 0 Then
                 Dim s As String = "This is not a valid Design Requirement file."
-                ShowMessage(s, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage(s, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
                 Exit Sub
             End If
@@ -337,7 +337,7 @@ Partial Friend Class SizingDesignRequirements_UC
                     message.AppendLine("The following error occurred while saving data:")
                     message.AppendLine()
                     message.Append(" "c, 6).Append(CMDialogErrorCheck(Err.Number))
-                    ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+                    ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
                     Exit Sub
                 End If
             End If

@@ -179,7 +179,7 @@ Partial Module SolveMod
                                 Exec_Time = GetElapsedRunTimeSeconds(SolverTimeElapsed)
                                 ErrMsg = "Did Not converge On pressure solution In " & Format(maxIter, "####") & " iterations." & IterationInfo
                                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-                                ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                 ResetControlledDischargePressureJcts()
                             End If
                             SolverError = SolverErrorEnum.PRESSURE_CONVERGENCE_ERROR
@@ -611,7 +611,7 @@ Partial Module SolveMod
                 Exec_Time = GetElapsedRunTimeSeconds(SolverTimeElapsed)
                 ErrMsg = "Did Not converge On Flow solution In " & Format(maxIter, "####") & " iterations." & IterationInfo
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-                ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             End If
             SolverError = SolverErrorEnum.FLOWRATE_CONVERGENCE_ERROR
         End If

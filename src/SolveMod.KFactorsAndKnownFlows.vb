@@ -99,7 +99,7 @@ Partial Module SolveMod
                     Msg = Msg & vbCrLf & StartPipe(i)
                 End If
             Next
-            ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             ' True only when a message was shown. Otherwise the function ends with the default
             ' False.
             FrictionlessVariableFlowLegsExist = True

@@ -288,7 +288,7 @@ Partial Module SolveMod
             ' mode, only a Yes answer turns the result back to True.
             If Not BatchMode Then
                 ErrorMessage = "Do you still want to run this model?"
-                Dim result As DialogResult = ShowMessage(ErrorMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, FORMSolutionProgress, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                Dim result As DialogResult = ShowMessage(ErrorMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, FORMSolutionProgress, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                 If result = DialogResult.Yes Then
                     ChkPumpCurves = True
                 End If

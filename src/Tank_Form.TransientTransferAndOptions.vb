@@ -314,7 +314,7 @@ Partial Friend Class Tank_Form
             If Not String.IsNullOrEmpty(.EditText) Then
                 If Double.TryParse(.EditText, ResultDoubleValue) = False Then
                     Msg = "Only real numbers are allowed. Please enter a new value."
-                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     e.Cancel = True
                     Exit Sub
                 End If
@@ -330,7 +330,7 @@ Partial Friend Class Tank_Form
             If Not String.IsNullOrEmpty(.EditText) Then
                 If Double.TryParse(.EditText, ResultDoubleValue) = False Then
                     Msg = "Only real numbers are allowed. Please enter a new value."
-                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     e.Cancel = True
                     Exit Sub
                 End If

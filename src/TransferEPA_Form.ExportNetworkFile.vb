@@ -109,7 +109,7 @@ Partial Friend Class TransferEPA_Form
             If (friction(frictionModels.frictionAbsolute) <> 0) And (friction(frictionModels.frictionHW) <> 0) Then
                 Dim sb As New System.Text.StringBuilder()
                 sb.Append("Warning - ").Append(friction(frictionModels.frictionAbsolute)).Append(" pipes with Absolute roughness and ").Append(friction(frictionModels.frictionHW)).AppendLine(" pipes with Hazen-Williams roughness. Continuing export...")
-                ShowMessage(sb, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+                ShowMessage(sb, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
             End If
             ' One head loss formula is written for the whole file, so the majority roughness model
             ' wins. A tie, including no pipes of either kind, falls back to D-W. Example: 12
@@ -232,7 +232,7 @@ Partial Friend Class TransferEPA_Form
                                 End If
 
                             Else
-                                ShowMessage("Caution: No pump curve given for pump " & Junction.Number & "... Continuing export.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                                ShowMessage("Caution: No pump curve given for pump " & Junction.Number & "... Continuing export.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                                 EPA_Info.AddPump(nextOptionPipeNumber, nextOpenJctNumber - 1, nextOpenJctNumber, "", "", "", "")
                                 nextOptionPipeNumber += 1
                             End If
@@ -427,10 +427,10 @@ Partial Friend Class TransferEPA_Form
 
             If String.IsNullOrEmpty(Errortext) Then
                 ShowMessage("The export was successful.",
-                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             Else
                 ShowMessage("There were errors during the export: " & Environment.NewLine & Environment.NewLine & Errortext,
-                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             End If
 
         Catch ex As Exception

@@ -84,9 +84,9 @@ Partial Friend Class VisualReportControl_Form
         'check minimum and rest conditions
         NumberConditions = ComboBoxNumberofConditions.Text
         If NumberConditions < 2 Then
-            ShowMessage("You cannot have fewer than two conditions.", MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("You cannot have fewer than two conditions.", MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
         ElseIf NumberConditions > 160 Then
-            ShowMessage("You cannot have more than 160 conditions.", MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            ShowMessage("You cannot have more than 160 conditions.", MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
         Else
             AutoColorMapRoutine()
         End If
@@ -166,7 +166,7 @@ Partial Friend Class VisualReportControl_Form
 
         If ActiveColor < 0 Then
             SMsg = "No color selected yet. Please click Set Color..."
-            Result = ShowMessage(SMsg, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            Result = ShowMessage(SMsg, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             Return True
         End If
 
@@ -174,7 +174,7 @@ Partial Friend Class VisualReportControl_Form
             If ActiveColor = ColorMapColor(MapIndex) Then
                 'duplicate color
                 SMsg = "The color selected has already been added.  Please select a different color."
-                Result = ShowMessage(SMsg, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                Result = ShowMessage(SMsg, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                 Return (True)
             End If
         Next MapIndex
@@ -196,7 +196,7 @@ Partial Friend Class VisualReportControl_Form
             If NewValue = ColorMapValue(MapIndex) Then
                 If NewOper = ColorMapOperator(MapIndex) Then
                     SMsg = "The value entered has already been added.  Please enter a different value."
-                    Result = ShowMessage(SMsg, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+                    Result = ShowMessage(SMsg, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                     Return (True)
                 End If
             End If
@@ -344,7 +344,7 @@ Partial Friend Class VisualReportControl_Form
         Dim Msg As New System.Text.StringBuilder
 
         Msg.Append("All current text locations will be reset to ").Append(AFTAppName).AppendLine(" default values.").AppendLine("Do you want to continue?")
-        Result = ShowMessage(Msg, MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+        Result = ShowMessage(Msg, MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
 
         If Result = Windows.Forms.DialogResult.Yes Then
             'user wants to reset text location
@@ -409,7 +409,7 @@ Partial Friend Class VisualReportControl_Form
             Msg = New System.Text.StringBuilder
             Msg.AppendLine("The following error occurred while saving to file:").AppendLine()
             Msg.Append(" "c, 6).AppendLine(CMDialogErrorCheck(Err.Number))
-            ShowMessage(Msg, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage(Msg, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
         Else
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             ' Form settings are written into VisualOutput only for saving; this snapshot is copied

@@ -191,7 +191,7 @@ Partial Module Workspace_Mod
         If DemoType = 1 Then
             Cursor.Current = Cursors.Default
             msg = "Cannot merge input files with Demo Option 1."
-            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             Exit Sub
         End If
 
@@ -222,7 +222,7 @@ Partial Module Workspace_Mod
 
                 Cursor.Current = Cursors.Default
                 msg = "Input file is not an " & GlobalDeclarations.AFTAppName & " input file."
-                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
                 Exit Sub
 
@@ -238,7 +238,7 @@ Partial Module Workspace_Mod
                 NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
                 Cursor.Current = Cursors.Default
                 msg = "Merge file is in an older " & GlobalDeclarations.AFTAppName & " format. First open the file separately and save it in version " & Format(GetAppVersion(""), "#.0") & " format before merging."
-                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 Exit Sub
             End If
 
@@ -249,7 +249,7 @@ Partial Module Workspace_Mod
                 msg = msg & " Thus the file format may not be consistent with " & GlobalDeclarations.AFTAppName & " " & Format(GetAppVersion(""), "#.0") & ". Do you want to try"
                 msg = msg & " to merge the file anyway?"
 
-                Value = Common_Mod.ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                Value = Common_Mod.ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
 
                 If Value = DialogResult.No Then
                     NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
@@ -267,7 +267,7 @@ Partial Module Workspace_Mod
             If MergeIsDemoFile > 0 Then
                 Cursor.Current = Cursors.Default
                 msg = "Cannot merge file created in the " & GlobalDeclarations.AFTAppName & " Demo."
-                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
                 Exit Sub
             End If
@@ -291,7 +291,7 @@ Partial Module Workspace_Mod
             ' merged.
             If NumDataSetsMerge > 1 Then
                 msg = "You have chosen a model that contains more than one scenario. Only the Base Scenario will be merged into the current model. See the documentation for information on how to merge in other scenarios. Do you want to continue?"
-                Value = Common_Mod.ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                Value = Common_Mod.ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 If Value = DialogResult.No Then
                     NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
                     Exit Sub
@@ -314,7 +314,7 @@ Partial Module Workspace_Mod
                 Cursor.Current = Cursors.Default
                 msg = "This merge process cannot be performed because it will result in more than"
                 msg = msg & " the maximum number of junctions on the Workspace (Max = " & ToSTR(GlobalDeclarations.MaxAllowedJcts) & ")."
-                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
                 Exit Sub
             End If
@@ -350,7 +350,7 @@ Partial Module Workspace_Mod
                 Cursor.Current = Cursors.Default
                 msg = "This merge process cannot be performed because it will result in more than"
                 msg = msg & " the maximum number of pipes on the Workspace (Max = " & ToSTR(GlobalDeclarations.MaxAllowedPipes) & ")."
-                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+                Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
                 NumPipeMerge = 0
                 GoTo CancelMerge
@@ -571,7 +571,7 @@ Partial Module Workspace_Mod
 
             msg = "Merge complete. Duplicate pipe and junction numbers in the merged model were changed to ensure no conflict with the current model."
             msg = msg & vbCrLf & vbCrLf & "Objects in the merged model have been automatically selected for ease of repositioning on the Workspace. It is best to grab a junction to move the selection of objects."
-            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             Exit Sub
 
 ' Reached from MergeError. Pipes are removed before the junctions they reference, newest index
@@ -602,7 +602,7 @@ MergeError:
             NewFileClose(FileIndex, Nothing, Nothing, Nothing, Nothing)
             Cursor.Current = Cursors.Default
             msg = "An unknown error occurred during the merge process. Merge not performed."
-            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
+            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
             GoTo CancelMerge
 
         End If

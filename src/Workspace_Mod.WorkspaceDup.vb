@@ -39,13 +39,13 @@ Partial Module Workspace_Mod
         ' Both limits are checked before anything changes. On failure, only DupFailed is set.
         If GlobalDeclarations.SelectedObjs.NumSelectedJcts() + GlobalDeclarations.MaxJctIndex > GlobalDeclarations.MaxAllowedJcts Then
             msg = "This duplication cannot be performed because it will result in more than the maximum allowed junctions on the Workspace (Max = " & CommonStrings.ToSTR(GlobalDeclarations.MaxAllowedJcts) & ")."
-            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             DupFailed = True
             Exit Sub
         End If
         If GlobalDeclarations.SelectedObjs.NumSelectedPipes() + GlobalDeclarations.MaxPipeIndex > GlobalDeclarations.MaxAllowedPipes Then
             msg = "This duplication cannot be performed because it will result in more than the maximum allowed pipes on the Workspace (Max = " & CommonStrings.ToSTR(GlobalDeclarations.MaxAllowedPipes) & ")."
-            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+            Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
             DupFailed = True
             Exit Sub
         End If
@@ -328,7 +328,7 @@ L0:
             msg = "The following error occurred performing this operation:" & vbCrLf & vbCrLf
             msg = msg & "".PadLeft(6) & ErrorToString(Err.Number)
         End If
-        Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+        Common_Mod.ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
         GlobalDeclarations.FORMWorkspace.UndoString = ""
         GlobalDeclarations.FORMWorkspace.UndoFlag = GlobalDeclarations.editEnum.EditNone
     End Sub

@@ -23,7 +23,7 @@ Friend Class eLLog
     If Not String.IsNullOrEmpty(mData) Then
       My.Computer.Clipboard.SetText(mData)
     End If
-    ShowMessage("All text has been copied to the clipboard.", MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+    ShowMessage("All text has been copied to the clipboard.", MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
   End Sub
 
 

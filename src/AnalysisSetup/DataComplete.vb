@@ -281,7 +281,7 @@ Friend Class DataComplete
 				' on its own line below the message.
 				WarningText &= String.Concat(vbCrLf, CStr(PipeNumber))
 			Next
-			ShowMessage("The cannot be run because the following pipes have an undefined fluid: " & WarningText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0)
+			ShowMessage("The cannot be run because the following pipes have an undefined fluid: " & WarningText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 			Return CodeBase.AnalysisSetup.Status.Undefined
 		End If
 		Return CodeBase.AnalysisSetup.Status.Defined
