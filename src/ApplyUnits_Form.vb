@@ -33,7 +33,7 @@ Friend Class ApplyUnits_Form
 			.BindStart()
 			' Each entry stores its family index as its value, so checked items map back to
 			' UnitFamily and PreferredUnits; only families with FamilyStatus 1 are listed.
-			For Family = 0 To 44
+			For Family = 0 To NUM_UNITS
 				If UnitFamily(Family).FamilyStatus = 1 Then
 					.RENVEVIAListAdd(GetUnitFamilyName(Family) _
 						& AddParen(ComponentData.ParameterData.PreferredUnits(Family), True), Family)

@@ -466,7 +466,7 @@ Err_Heading:
             ErrLocation = "Preferred Units"
             GetStringArray(LocalString, 0, CurrLine, ParameterData.PreferredUnits, ArrayNdx, ErrLocation)
             ' if bad setting is passed in, set to the default
-            For LoopNdx = 0 To 44
+            For LoopNdx = 0 To NUM_UNITS
                 ' Or does not short-circuit, so GetUnitIndex runs even for an entry already
                 ' outside its family. Any entry failing either test gets the default for
                 ' ParameterData.UnitSystem, which may have just been replaced from this same

@@ -195,7 +195,7 @@ Public Class OptionsUnitCustom_UC
         filewriter.WriteLine("Unit Type,Unit Name,Custom Name")
         ' Requires at least 45 families and unique FamilyName values. SortedDictionary.Add throws
         ' on a duplicate key.
-        For i = 0 To 44
+        For i = 0 To NUM_UNITS
             sorter.Add(UnitFamily(i).FamilyName, i)
         Next
 

@@ -35,7 +35,7 @@ Friend Class OptionsUnitSystem_UC
             .TextMatrix(0, 0) = "Unit Family"
             .TextMatrix(0, 1) = "Preferred Unit"
             ' Families 0 to 44; the edit handlers check the same range.
-            For i = 0 To 44
+            For i = 0 To NUM_UNITS
                 If UnitFamily(i).FamilyStatus = 1 Then
                     'add item
                     UnitName = UnitFamily(i).FamilyName

@@ -288,14 +288,14 @@ Partial Friend Class StartupControl_Form
         ' Upper bound 44 gives elements 0 to 44.
         ReDim mvarSaveUnitFamily(44)
 
-        For Count = 0 To 44
+        For Count = 0 To NUM_UNITS
             ' New objects are used here. Keeping the shared references would make the snapshot
             ' change along with UnitFamily.
             mvarSaveUnitFamily(Count) = New UnitFamily_Cls
             mvarSaveUnitFamily(Count).CopyMeFrom(UnitFamily(Count)) 'UnitFamily is a shared variable
         Next 'Count
 
-        For Count = 0 To 44
+        For Count = 0 To NUM_UNITS
             mvarSavePreferredUnits(Count) = ParameterData.PreferredUnits(Count)
         Next 'Count
 
@@ -312,7 +312,7 @@ Partial Friend Class StartupControl_Form
 
         ' Copies back into the existing UnitFamily objects, so any code holding those references
         ' sees the restored values.
-        For Count = 0 To 44
+        For Count = 0 To NUM_UNITS
             UnitFamily(Count).CopyMeFrom(mvarSaveUnitFamily(Count))
             ParameterData.PreferredUnits(Count) = mvarSavePreferredUnits(Count)
         Next 'Count
@@ -681,7 +681,7 @@ Partial Friend Class StartupControl_Form
         ' Runs after the unit lists are rebuilt, because ResetUnitSystem and AddIndustryUnitTypes
         ' can change the preferred names. The bound 44 must match the 45 families saved in
         ' SaveUnitConifg.
-        For TypeCount As Integer = 0 To 44
+        For TypeCount As Integer = 0 To NUM_UNITS
             UnitName = mvarSavePreferredUnits(TypeCount)
             Index = UnitFamily(TypeCount).GetCustomIndex(UnitName)
             ' Only a positive index counts as a match. Otherwise the preferred unit stays as the

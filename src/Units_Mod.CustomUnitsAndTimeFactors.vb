@@ -28,7 +28,7 @@ Partial Module Units_Mod
             Dim UnitFamily_i, UnitTypes_j As Integer
             ' Assumes UnitFamily holds at least 45 entries and that each UnitType list is indexed
             ' from 1 to NumUnits.
-            For UnitFamily_i = 0 To 44
+            For UnitFamily_i = 0 To NUM_UNITS
                 With UnitFamily(UnitFamily_i)
                     For UnitTypes_j = 1 To .NumUnits
                         .UnitType(UnitTypes_j).AlternateUnit = .UnitType(UnitTypes_j).Name
@@ -55,7 +55,7 @@ Partial Module Units_Mod
 
         MDefaultUnitDict.Clear()
         ' The first pass keeps each default name once, in first-seen order.
-        For UnitFamily_k = 0 To 44
+        For UnitFamily_k = 0 To NUM_UNITS
             With UnitFamily(UnitFamily_k)
                 For UnitTypes_k = 1 To .NumUnits
                     If MDefaultUnitDict.ContainsKey(.UnitType(UnitTypes_k).Name) = False Then
@@ -179,7 +179,7 @@ Partial Module Units_Mod
         End If
         '---------------------------------------------------------------------------------------
         Number = 0
-        For UnitFamily = 0 To 44
+        For UnitFamily = 0 To NUM_UNITS
             With Units_Mod.UnitFamily(UnitFamily)
                 For Unit = 1 To .NumUnits
                     If .UnitType(Unit).Source = 1 Then Number = Number + 1
@@ -189,7 +189,7 @@ Partial Module Units_Mod
 
         StreamWriter.WriteLine("NumberCustomUnits=" & ToSTR(Number))
         Number = 0
-        For UnitFamily = 0 To 44
+        For UnitFamily = 0 To NUM_UNITS
             With Units_Mod.UnitFamily(UnitFamily)
                 For Unit = 1 To .NumUnits
                     With .UnitType(Unit)
@@ -223,7 +223,7 @@ Partial Module Units_Mod
         Dim UnitTypes_j As Integer
         Dim AnyWritten As Boolean
 
-        For UnitFamily_i = 0 To 44
+        For UnitFamily_i = 0 To NUM_UNITS
             With UnitFamily(UnitFamily_i)
                 StreamWriter.Write(.FamilyName & "=")
                 AnyWritten = False

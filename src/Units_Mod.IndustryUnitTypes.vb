@@ -364,7 +364,7 @@ Public Function GetUnitFamilyIndexFromName(ByVal name As String) As Integer
 
         ' The bound is fixed at 44, so UnitFamily must hold at least 45 loaded entries. A shorter
         ' array throws before a later name is reached, and an empty slot throws on FamilyName.
-        For iFamily = 0 To 44
+        For iFamily = 0 To NUM_UNITS
             ' Under Option Compare Text this match ignores case, so "pressure" finds a family
             ' named "Pressure". The first matching index wins if two families share a name.
             If UnitFamily(iFamily).FamilyName = name Then

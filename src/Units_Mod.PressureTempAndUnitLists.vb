@@ -602,7 +602,7 @@ cleanup:
 		LControl.BindStart()
 
 		' Families are fixed at indices 0 to 44, so UnitFamily must hold at least 45 entries.
-		For FamilyNum = 0 To 44
+		For FamilyNum = 0 To NUM_UNITS
 			If UnitFamily(FamilyNum).FamilyStatus = 1 Then 'Only if enabled does the family type get acquired
 
 				NewLine = UnitFamily(FamilyNum).FamilyName

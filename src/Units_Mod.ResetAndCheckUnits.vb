@@ -122,7 +122,7 @@ Partial Module Units_Mod
         Dim Flow As Integer
         Dim Pressure As Integer
 
-        For FamilyIndex = 0 To 44
+        For FamilyIndex = 0 To NUM_UNITS
             If UnitSystem = unitsystemEnum.unitsystemEnglish Then
                 DeselectAllUnits(FamilyIndex)
                 SelectEnglishUnits(FamilyIndex)

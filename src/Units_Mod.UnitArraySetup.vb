@@ -23,12 +23,12 @@ Partial Module Units_Mod
         ' every family from nothing. The bound 44 gives 45 slots, indices 0 to 44. A new family
         ' needs this bound and the loop bound raised together, plus a With block for the new
         ' index.
-        ReDim UnitFamily(44)
+        ReDim UnitFamily(NUM_UNITS)
 
         ' Every slot gets a fresh object and Active family status before any block runs. A block
         ' that never touches FamilyStatus therefore leaves its family Active. Every slot from 0 to
         ' 44 is filled by exactly one block below.
-        For i As Integer = 0 To 44
+        For i As Integer = 0 To NUM_UNITS
             UnitFamily(i) = New UnitFamily_Cls
             UnitFamily(i).FamilyStatus = unitstatusEnum.unitstatusActive
         Next i

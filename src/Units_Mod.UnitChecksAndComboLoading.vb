@@ -22,7 +22,7 @@ Partial Module Units_Mod
         If EXE_Mode Then On Error Resume Next
         Dim I As Integer
         ' This assumes 45 families, numbered 0 to 44. Returns -1 when no family has this name.
-        For I = 0 To 44
+        For I = 0 To NUM_UNITS
             If FamilyName = UnitFamily(I).FamilyName Then
                 Return I
             End If

@@ -46,7 +46,7 @@ Partial Module Units_Mod
         Dim GoodField As Integer
 
         ' Families 0 to 44 are read, so UnitFamily must hold at least 45 entries.
-        For n = 0 To 44
+        For n = 0 To NUM_UNITS
             ' A fresh list for each family keeps one family's indices from leaking into the next.
             VariableList = New List(Of Integer)
             With UnitFamily(n)
@@ -145,7 +145,7 @@ Partial Module Units_Mod
         ' In EXE_Mode an error in one family is ignored and the loop goes on to the rest.
         If EXE_Mode Then On Error Resume Next
 
-        For n = 0 To 44
+        For n = 0 To NUM_UNITS
             UnitFamily(n).RemoveCustomUnits()
         Next n
 

@@ -229,7 +229,7 @@ Partial Module Units_Mod
     Friend Sub MakeAllPreferredUnitsAvailable()
         ' The family index is also the index into PreferredUnits. Inactive families are left as
         ' they are.
-        For i = 0 To 44 ' make all of the preferred units available
+        For i = 0 To NUM_UNITS ' make all of the preferred units available
             If UnitFamily(i).FamilyStatus = ObjectStatusEnum.statusActive Then
                 UnitFamily(i).MakePreferredUnitAvailable(ComponentData.ParameterData.PreferredUnits(i))
             End If
@@ -243,7 +243,7 @@ Partial Module Units_Mod
         GetUnitFamilyIndexFromUnitName = -1 ' returns -1 if this unit does not exist
         ' Families are scanned from 0 to 44 and the first match wins. A unit name found in more
         ' than one family resolves to the lowest index.
-        For i = 0 To 44
+        For i = 0 To NUM_UNITS
             If IsUnitsInFamily(i, CheckUnitName) Then
                 GetUnitFamilyIndexFromUnitName = i
                 Exit For
@@ -258,7 +258,7 @@ Partial Module Units_Mod
         GetUnitFamilyIndexFromCustomUnitName = -1 ' returns -1 if this unit does not exist
         ' Scanned in the same order as GetUnitFamilyIndexFromUnitName. UnitFamily must hold at
         ' least 45 entries.
-        For i = 0 To 44
+        For i = 0 To NUM_UNITS
             If IsCustomUnitsInFamily(i, CheckUnitName) Then
                 GetUnitFamilyIndexFromCustomUnitName = i
                 Exit For

@@ -622,7 +622,7 @@ ErrorExit:
             .UnitIndustries = New List(Of Integer)
             ' There are 45 preferred-unit slots, 0 to 44. Slot 0 is read later as the default
             ' elevation unit.
-            For i As Integer = 0 To 44
+            For i As Integer = 0 To NUM_UNITS
                 .PreferredUnits(i) = GetDefaultUnits(i, .UnitSystem, .SIDefault)
             Next i
         End With
