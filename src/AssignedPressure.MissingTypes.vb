@@ -3,12 +3,12 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class AssignedPressure
-    ''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+    ''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
     Public Enum fgrEventOperator
         fgrEventOperator_FirstEvent
         fgrEventOperator_SecondEvent
     End Enum
-    ''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+    ''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
     Public Enum fgrStagnation
         stagnation
         static_Renamed

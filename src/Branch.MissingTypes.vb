@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class Branch
-    ''' <summary>Used in SOLVMOD2.2.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.CompressibilityAndTemperature.vb.</summary>
     Public Enum BranchParams
         Branch_Known_Direction_Flow
     End Enum

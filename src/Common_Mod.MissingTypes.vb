@@ -3,9 +3,9 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module Common_Mod
-    ''' <summary>Used in Scenario.22.vb.</summary>
+    ''' <summary>Used in Scenario.GroupManagerAndReportStrings.vb.</summary>
     Public Enum runmodenum
-        runmodsteady = 1 ' ScenarioAnalysisType 1 steady, 2 transient (Scenario.22.vb:876-884, Scenario.17.vb:416-419), as analysisTypeEnum
+        runmodsteady = 1 ' ScenarioAnalysisType 1 steady, 2 transient (Scenario.GroupManagerAndReportStrings.vb:876-884, Scenario.SysPropsAndFileWrites.vb:416-419), as analysisTypeEnum
         runmodtransient = 2
         runmodsstransient = 3
     End Enum

@@ -3,20 +3,20 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module ComponentData
-    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    ''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
     Public Enum AccelerationTypeEnum
         GravityConstant
         Rotational
     End Enum
-    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    ''' <summary>Used in CheckValve_Form.TransferCheckValveData.vb.</summary>
     Public Enum alertStateEnum
         Alert
     End Enum
-    ''' <summary>Used in GraphData_Form.15.vb, SOLVMOD2.vb, SizingDesignRequirements_UC.9.vb.</summary>
+    ''' <summary>Used in GraphData_Form.ControlValveDataAndGraphTypes.vb, SOLVMOD2.vb, SizingDesignRequirements_UC.DeleteAndDuplicateDR.vb.</summary>
     Public Enum componentTypeEnum
         ' JctType codes and NumberOfComponentTypes indices: JunctionTypeEnum's numbers, by the data
         ' each use reads (the JctControlValve list, JPump, JSpray, JReliefValve; the boundary
-        ' junctions of GraphData_Form.15.vb:382, the tank being the program's reservoir).
+        ' junctions of GraphData_Form.ControlValveDataAndGraphTypes.vb:382, the tank being the program's reservoir).
         eJCT_CONTROL_VALVE = 9
         eJCT_PUMP_ADV_SYS = 17
         eJCT_ASSIGNED_PRESSURE = 4
@@ -31,28 +31,28 @@ Partial Module ComponentData
         eJCT_TANK_SIMPLE
         eJCT_SINK
     End Enum
-    ''' <summary>Used in SolveMod.76.vb.</summary>
+    ''' <summary>Used in SolveMod.OptDebugAndArchiveRead.vb.</summary>
     Public Enum CompTypeEnum
         ' NumberOfComponentTypes indices (JunctionTypeEnum): the pump junction is the compressor
-        ' here (SOLVMOD2.12.vb:178), the control valves are read from JctControlValve.
+        ' here (SOLVMOD2.DependentFlowUpdates.vb:178), the control valves are read from JctControlValve.
         Compressor = 17
         Pump = 17
         ControlValve = 9
     End Enum
-    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.SonicAndValveCvFlow.vb.</summary>
     Public Enum ConnectionEndEnum
-        connInlet = 1 ' a junction's pipe slots PipeIndex(1), PipeIndex(2) ("inlet pipe 1", SOLVMOD2.30.vb:246; SolveMod.86.vb:177-181)
+        connInlet = 1 ' a junction's pipe slots PipeIndex(1), PipeIndex(2) ("inlet pipe 1", SOLVMOD2.SonicAndValveCvFlow.vb:246; SolveMod.DesignVariableUpdates.vb:177-181)
         connOutlet = 2
     End Enum
-    ''' <summary>Used in ExcelExportManager.9.vb.</summary>
+    ''' <summary>Used in ExcelExportManager.DesignReqExport.vb.</summary>
     Public Enum ConstraintIndexEnum
         Min
     End Enum
-    ''' <summary>Used in Valve_Form.15.vb.</summary>
+    ''' <summary>Used in Valve_Form.ButtonsAndReducedPortLoss.vb.</summary>
     Public Enum copyJctEnum
         copyJctEverythingExceptNames
     End Enum
-    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    ''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
     Public Enum CustomFluidDBFile
         RENVEVIAStandard
     End Enum
@@ -60,27 +60,27 @@ Partial Module ComponentData
     Public Enum CVOptParametersEnum
         valvept_interval
     End Enum
-    ''' <summary>Used in SOLVMOD2.27.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.ChempakSetupAndOrificeArea.vb.</summary>
     Public Enum DatabaseMode
-        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 2 Chempak, 6 REFPROP), by the routines
-        ' each branch calls (SOLVMOD2.27.vb:79-85).
+        ' SystemData.DatabaseSource codes (SOLVMOD2.SprayJctAndSaturationTemp.vb: 2 Chempak, 6 REFPROP), by the routines
+        ' each branch calls (SOLVMOD2.ChempakSetupAndOrificeArea.vb:79-85).
         langChemPak = 2
         langRefProp = 6
     End Enum
-    ''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+    ''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
     Public Enum DataManagementConstants
         UseFileNotInMemory
         RemoveData
     End Enum
-    ''' <summary>Used in ScenarioManager.5.vb.</summary>
+    ''' <summary>Used in ScenarioManager.LayersAndRecursiveWrites.vb.</summary>
     Public Enum DemoStatusEnum
         DemoStatusNone
     End Enum
-    ''' <summary>Used in Branch_Form.6.vb.</summary>
+    ''' <summary>Used in Branch_Form.TransferBranchData.vb.</summary>
     Public Enum DesignAlertsEnum
         DesignAlertCaution
     End Enum
-    ''' <summary>Used in Workspace_Mod.15.vb.</summary>
+    ''' <summary>Used in Workspace_Mod.PasteAndUndo.vb.</summary>
     Public Enum dlgGridLineStyleEnum
         gsSolid
         gsDash
@@ -100,19 +100,19 @@ Partial Module ComponentData
         ROUND_DUCT
         DUCT
     End Enum
-    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    ''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
     Public Enum FluidAccuracyEnum
         HighAccuracy = 1 ' stored codes: High 1, Standard 2 (AS_Fluid_GasUC transfer)
         LowAccuracy = 2
     End Enum
-    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    ''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
     Public Enum FluidDatabase
         RENVEVIAStandard = 1 ' SystemData.DatabaseSource codes the property routines test
         ChempakDB = 2
         ASME1967 = 4
         REFPROP = 6
     End Enum
-    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.SonicAndValveCvFlow.vb.</summary>
     Public Enum FluidDatabaseSource
         ' SystemData.DatabaseSource codes, as ComponentData.FluidDatabase above.
         STANDARD = 1
@@ -141,20 +141,20 @@ Partial Module ComponentData
         pressure_head_oft_Inlet
         pressure_head_oft_Outlet
     End Enum
-    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.SonicAndValveCvFlow.vb.</summary>
     Public Enum JctSpecialCondition
         VirtualVRVMAXIMUM
     End Enum
-    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.SonicAndValveCvFlow.vb.</summary>
     Public Enum JunctionLossesType
         ' Valve LossType 0 Cv, 7 Kv (losstypeEnum): SonicFlowWithCvKv takes the first branch's value as the
-        ' Cv itself and converts the second's with Kv_To_Cv (SOLVMOD2.30.vb:58-98).
+        ' Cv itself and converts the second's with Kv_To_Cv (SOLVMOD2.SonicAndValveCvFlow.vb:58-98).
         KFACTOR = 0
         Cv = 7
         BrooksFlowRate
         GPSASTD787
     End Enum
-    ''' <summary>Used in SOLVMOD2.30.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.SonicAndValveCvFlow.vb.</summary>
     Public Enum JunctionStatusEnum
         STAT_FULL_OPEN_1
         STAT_FULL_OPEN_2
@@ -169,26 +169,26 @@ Partial Module ComponentData
         GenericCurveFit
         UseCurveFitData
     End Enum
-    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    ''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
     Public Enum MixtureFractionEnum
-        MassFractionType = 1 ' FractionUnitsType 1 mass, 2 mole, as MixtureFractionUnits (AS_Fluid_GasUC.2.vb:204-206)
+        MassFractionType = 1 ' FractionUnitsType 1 mass, 2 mole, as MixtureFractionUnits (AS_Fluid_GasUC.TransferFluidData.vb:204-206)
         MoleFractionType = 2
     End Enum
     ''' <summary>Used in Start_Form.vb.</summary>
     Public Enum OptParametersEnum
         pump_datum_el
     End Enum
-    ''' <summary>Used in Workspace_Layers_UC.5.vb.</summary>
+    ''' <summary>Used in Workspace_Layers_UC.ToolbarAndLayerEdits.vb.</summary>
     Public Enum OutputStyleEnum
         outputAll
     End Enum
     ''' <summary>Used in SolutionProgress_Form.vb.</summary>
     Public Enum outputTypeStyle
-        ' OutputToPrinter/OutputToFile hold a check box's state (OutputControl_Form.11.vb; 1 in
-        ' SolveMod.42.vb:1087).
+        ' OutputToPrinter/OutputToFile hold a check box's state (OutputControl_Form.LoadAndTransferOutputData.vb; 1 in
+        ' SolveMod.RunSolver.vb:1087).
         PRINTOUTPUT = 1
     End Enum
-    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    ''' <summary>Used in CheckValve_Form.TransferCheckValveData.vb.</summary>
     Public Enum overwriteCode
         DoNotOverwrite
         OverwriteRaw
@@ -199,7 +199,7 @@ Partial Module ComponentData
         FlowRate_lbm_s
         FlowRate_cfs
         ' A design alert's Parameter is a pipe output parameter number: the Design Alert Manager
-        ' offers velocity as 7 (DesignAlertMgr_Form.3.vb; Velocity Average, AFTAPIParameters.6.vb),
+        ' offers velocity as 7 (DesignAlertMgr_Form.AlertObjectSelection.vb; Velocity Average, AFTAPIParameters.PipeOutputMappings.vb),
         ' and the literals below (41, 44 enthalpy, 123 saturation temperature, 140, 141 EGL, HGL) are
         ' numbers of the same table.
         Velocity = 7
@@ -225,7 +225,7 @@ Partial Module ComponentData
         Pressure_psia_Min_W
         JctHead
     End Enum
-    ''' <summary>Used in TeeWye_Form.6.vb.</summary>
+    ''' <summary>Used in TeeWye_Form.OptionAndTabEvents.vb.</summary>
     Public Enum pressureHeadUnits
         pressureHeadUnitsHead
         pressureHeadUnitsPressure
@@ -247,17 +247,17 @@ Partial Module ComponentData
         NPSHR_ft
         DifferentialHead_ft
     End Enum
-    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    ''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
     Public Enum SpecificHeatRatioEnum
         InternalDatabase
         UserSpecified
     End Enum
-    ''' <summary>Used in SolveMod.12.vb.</summary>
+    ''' <summary>Used in SolveMod.TankSumOutputVars.vb.</summary>
     Public Enum tankType
         FiniteVolume
         Infinite
     End Enum
-    ''' <summary>Used in CheckValve_Form.8.vb.</summary>
+    ''' <summary>Used in CheckValve_Form.TransferCheckValveData.vb.</summary>
     Public Enum transientDataIndexEnum
         OpeningTransientIndex
         ClosingTransientIndex
@@ -285,7 +285,7 @@ Partial Module ComponentData
         DifferentialHead_ft
         DifferentialPressure
     End Enum
-    ''' <summary>Used in SolveMod.80.vb.</summary>
+    ''' <summary>Used in SolveMod.AccumulatedAndValveTransient.vb.</summary>
     Public Enum WrapHeadersEnum
         WrapHeadersOneLine
     End Enum

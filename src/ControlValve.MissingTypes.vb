@@ -3,16 +3,16 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class ControlValve
-    ''' <summary>Used in SolveMod.84.vb.</summary>
+    ''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
     Public Enum controlvalveFailureStates
         failureControlvalveopen
         NoFailure
     End Enum
-    ''' <summary>Used in SolveMod.6.vb.</summary>
+    ''' <summary>Used in SolveMod.CreateLegsAndPipeHTOutput.vb.</summary>
     Public Enum CtrlValveType
         CVFIXED_D
     End Enum
-    ''' <summary>Used in SolveMod.62.vb.</summary>
+    ''' <summary>Used in SolveMod.ValveStateAndSolutionProgress.vb.</summary>
     Public Enum solverfailurestateEnum
         CouldntControlPressurePressureAdded
         CouldntControlPressureReverseFlow
@@ -22,7 +22,7 @@ Partial Class ControlValve
         SCVCouldntControlPressureReverseFlowCase
         SCVCouldntControlPressureReverseFlowAddCase
     End Enum
-    ''' <summary>Used in SolveMod.62.vb.</summary>
+    ''' <summary>Used in SolveMod.ValveStateAndSolutionProgress.vb.</summary>
     Public Enum valvetypeEnum
         ReducingValve
         SustainingValve

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class CostMgr
-    ''' <summary>Used in Optimization_Mod.13.vb.</summary>
+    ''' <summary>Used in Optimization_Mod.OptParametersAndPipeCosts.vb.</summary>
     Public Enum CostDBType
         CDBZeroList
         CDBAddLossList

@@ -3,17 +3,17 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class DatabaseObject
-    ''' <summary>Used in PumpSuggestForm.3.vb.</summary>
+    ''' <summary>Used in PumpSuggestForm.SourceDBAndPumpArray.vb.</summary>
     Public Enum dbactivityEnum
         dbactivityEngineering
     End Enum
-    ''' <summary>Used in DBManage_Material_Form.5.vb.</summary>
+    ''' <summary>Used in DBManage_Material_Form.SetDefaultsAndDataSetLists.vb.</summary>
     Public Enum dbstructureorigin
         Custom
         Size
         Material
     End Enum
-    ''' <summary>Used in DBCustom_Mod.5.vb.</summary>
+    ''' <summary>Used in DBCustom_Mod.UserDataAndMaterialLibs.vb.</summary>
     Public Enum dbwriteprivilegeEnum
         ' SetStaticDatabases writes these in the source-type field of the internal library (read
         ' only) and the local user library (writable), which the library lists give

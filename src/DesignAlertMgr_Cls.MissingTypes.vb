@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class DesignAlertMgr_Cls
-    ''' <summary>Used in JunctionCommon.16.vb.</summary>
+    ''' <summary>Used in JunctionCommon.DesignAlertChecks.vb.</summary>
     Public Enum DARealParamIndexPump
         HeadRise
         PressureRise
@@ -19,14 +19,14 @@ Partial Class DesignAlertMgr_Cls
         ThermStagInletPressure
         ThermStagOutletPressure
     End Enum
-    ''' <summary>Used in JunctionCommon.16.vb.</summary>
+    ''' <summary>Used in JunctionCommon.DesignAlertChecks.vb.</summary>
     Public Enum DARealParamIndexTank
         InitialTankLevel
         MaxTankLevel
         InitialTankVol
         MaxTankMass
     End Enum
-    ''' <summary>Used in JunctionCommon.16.vb.</summary>
+    ''' <summary>Used in JunctionCommon.DesignAlertChecks.vb.</summary>
     Public Enum DARealParamIndexValve
         PressureDrop
         HeadLoss

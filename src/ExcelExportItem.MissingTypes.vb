@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class ExcelExportItem
-    ''' <summary>Used in ExcelExportManager.8.vb, ExcelExportManager_Form.5.vb.</summary>
+    ''' <summary>Used in ExcelExportManager.TransientExport.vb, ExcelExportManager_Form.ParameterAndGraphLists.vb.</summary>
     Public Enum ExportTypeEnum
         exporttypeOneObjectOneParameter
         exporttypeAllObjectsOneParameter

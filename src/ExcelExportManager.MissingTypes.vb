@@ -9,13 +9,13 @@ Partial Class ExcelExportManager
         Sheets
         Workbooks
     End Enum
-    ''' <summary>Used in ExcelExportManager_Form.2.vb.</summary>
+    ''' <summary>Used in ExcelExportManager_Form.SetInitialInfo.vb.</summary>
     Public Enum FileLocationEnum
         xlNewWorkbook
         xlExistingWorkBook
         xlExistingInstance
     End Enum
-    ''' <summary>Used in ExcelExportManager_Form.12.vb.</summary>
+    ''' <summary>Used in ExcelExportManager_Form.SaveLoadExportItems.vb.</summary>
     Public Enum FileLocationTypeEnum
         NewWorkbook
         PreviouslySaved

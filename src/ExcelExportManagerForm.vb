@@ -72,7 +72,7 @@ Partial Friend Class ExcelExportManager_Form
         grdExportObjsColShowMeButton
         grdExportObjsColMax = grdExportObjsColShowMeButton
         ' Second names for grid columns: the row-heading check is the Excel header column, the
-        ' object index/tag is the cell data of the object column (set in ExcelExportManager_Form.10.vb);
+        ' object index/tag is the cell data of the object column (set in ExcelExportManager_Form.ComponentEditorDropDown.vb);
         ' orientation on the export type column is a guess.
         grdExportObjsColIncludeRowHdg = grdExportObjsColExcelHeader
         grdExportObjsColOrientation = grdExportObjsColExportType

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module FileIO_Mod
-    ''' <summary>Used in GraphFormat_Form.2.vb.</summary>
+    ''' <summary>Used in GraphFormat_Form.ButtonsAndHighlight.vb.</summary>
     Public Enum INIFileDirectoryTypeEnum
         INIFileDirectory_User
     End Enum

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class FittingLossItem
-    ''' <summary>Used in Junction_Mod.8.vb.</summary>
+    ''' <summary>Used in Junction_Mod.CommonDataTransfer.vb.</summary>
     Public Enum CustomNameOptionEnum
         useMaxLength
     End Enum

@@ -18,13 +18,13 @@ Partial Module GlobalDeclarations
         Pressure2FlowRate
         PressureDrop2Length_VarPipe
     End Enum
-    ''' <summary>Used in GraphData_Form.27.vb.</summary>
+    ''' <summary>Used in GraphData_Form.GraphParamsLoad.vb.</summary>
     Public Enum animateEnum
         animateNone
         animateOutput
         animateSolver
     End Enum
-    ''' <summary>Used in ExcelExportManager.2.vb.</summary>
+    ''' <summary>Used in ExcelExportManager.SaveReadAndExecute.vb.</summary>
     Public Enum AppEnum
         fan
     End Enum
@@ -37,52 +37,52 @@ Partial Module GlobalDeclarations
         UpstreamRestrictedPipeArea
         DownstreamRestrictedPipeArea
     End Enum
-    ''' <summary>Used in Pump_Form.16.vb.</summary>
+    ''' <summary>Used in Pump_Form.ModelTabsOptionEvents.vb.</summary>
     Public Enum basisenum
         basisCurve
     End Enum
-    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.InitializeAndCostDBs.vb.</summary>
     Public Enum calpointEnum
         CalPointwall
     End Enum
-    ''' <summary>Used in LibraryBrowser_UC.4.vb.</summary>
+    ''' <summary>Used in LibraryBrowser_UC.TreeViewEvents.vb.</summary>
     Public Enum cfTypeEnum
         cfPolynomial
         cfPoints
     End Enum
-    ''' <summary>Used in SOLVMOD2.2.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.CompressibilityAndTemperature.vb.</summary>
     Public Enum Components
         comp_JunctionFlowKnown
         comp_JunctionPump
         comp_JunctionCV
         comp_JunctionBranch
     End Enum
-    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    ''' <summary>Used in Optimization_Mod.SetupDesignVariables.vb.</summary>
     Public Enum ControlValveControlType
         FlowControl
     End Enum
-    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    ''' <summary>Used in Optimization_Mod.SetupDesignVariables.vb.</summary>
     Public Enum ControlValveType
         FCV
     End Enum
-    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.InitializeAndCostDBs.vb.</summary>
     Public Enum ConvTypeEnum
         ConvTypeNone
     End Enum
-    ''' <summary>Used in Scenario.19.vb.</summary>
+    ''' <summary>Used in Scenario.CostSettingsAndProjectFluids.vb.</summary>
     Public Enum costEnergyCostSourceEnum
         sngEnergyCostNone
     End Enum
-    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    ''' <summary>Used in HeatExchanger.FillJctTypeMDGrid.vb.</summary>
     Public Enum CurveFitEnum
-        Polynomial1 = 1 ' the heat exchanger's curve fit: 1 polynomial, 2 table (HeatExchanger.3.vb:55-67)
+        Polynomial1 = 1 ' the heat exchanger's curve fit: 1 polynomial, 2 table (HeatExchanger.FillJctTypeGrid.vb:55-67)
         Tabular1 = 2
     End Enum
-    ''' <summary>Used in CurveFit_Form.29.vb, Valve.9.vb.</summary>
+    ''' <summary>Used in CurveFit_Form.FluidTransferAndRefDensity.vb, Valve.FillJctTypePopUp.vb.</summary>
     Public Enum CurveFitTypeEnum
         ' curvefittypeEnums codes: getCurveType gives the fluid polynomial (-3), the polynomial (1)
-        ' or the X-Y table (2) (CurveFit_Form.25.vb:577-589); a valve's log fit is -7, and its
-        ' "None" shows X-Y interpolated data (Valve.9.vb:243).
+        ' or the X-Y table (2) (CurveFit_Form.NonNewtonianAndInsulation.vb:577-589); a valve's log fit is -7, and its
+        ' "None" shows X-Y interpolated data (Valve.FillJctTypePopUp.vb:243).
         CurveFitType_None = 2
         curvefitPolyUser = -3
         curvefitPolyFirstOrder = 1
@@ -90,17 +90,17 @@ Partial Module GlobalDeclarations
         CurveFitType_Polynomial = 1
         CurveFitType_Log = -7
     End Enum
-    ''' <summary>Used in SOLVMOD2.4.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.SolverOnlyArraysSetup.vb.</summary>
     Public Enum DatabaseSource
-        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard library, 2 Chempak): the
+        ' SystemData.DatabaseSource codes (SOLVMOD2.SprayJctAndSaturationTemp.vb: 1 standard library, 2 Chempak): the
         ' standard branch reads the project fluid's molecular weight; the other is the Chempak
-        ' test of SOLVMOD2.2.vb:474 ("Pipe = 0 And DatabaseSource = 2").
+        ' test of SOLVMOD2.CompressibilityAndTemperature.vb:474 ("Pipe = 0 And DatabaseSource = 2").
         AFT_Fluid_Library = 1
         Alliance_Fluid_Library = 2
     End Enum
-    ''' <summary>Used in SOLVMOD2.14.vb, SOLVMOD2.2.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.JctConcentrationsAndEnthalpies.vb, SOLVMOD2.CompressibilityAndTemperature.vb.</summary>
     Public Enum DatabaseSourceEnum
-        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard, 2 and 3 Chempak, 4 steam, 6
+        ' SystemData.DatabaseSource codes (SOLVMOD2.SprayJctAndSaturationTemp.vb: 1 standard, 2 and 3 Chempak, 4 steam, 6
         ' REFPROP), by what each branch calls: Arrow the REFPROP composition routines, Data the
         ' Chempak ones, Excel paired with Data for the concentrations as 3 is with 2.
         AFT_SOLVER_Arrow = 6
@@ -122,17 +122,17 @@ Partial Module GlobalDeclarations
         dbFittingLossAddCritErgnClass
         dbFittingLossAddCustom
     End Enum
-    ''' <summary>Used in SolveMod.39.vb.</summary>
+    ''' <summary>Used in SolveMod.FluidOutputVars.vb.</summary>
     Public Enum dbTypeEnum
         dbTypeEPANET
         dbTypeFULLRULES
     End Enum
-    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    ''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
     Public Enum deltapressuretypeEnum
         deltapressuretypeHead
         deltapressuretypePressure
     End Enum
-    ''' <summary>Used in SOLVMOD2.4.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.SolverOnlyArraysSetup.vb.</summary>
     Public Enum DemoTypes
         ' A demo whose number is not known: -1 matches no DemoType (0 is no demo).
         WaterHammerDemo = -1
@@ -141,79 +141,79 @@ Partial Module GlobalDeclarations
     Public Enum DemoVersionTypes
         Not_Demo
     End Enum
-    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.DesignConditionsAndMST.vb.</summary>
     Public Enum eJctType
         jctPump = 17 ' JctType: JunctionTypeEnum.PUMP
     End Enum
-    ''' <summary>Used in Workspace_Mod.5.vb.</summary>
+    ''' <summary>Used in Workspace_Mod.PipeIndexFromTag.vb.</summary>
     Public Enum enumModelStatus
         Open
         Closed
     End Enum
-    ''' <summary>Used in Workspace_Mod.5.vb.</summary>
+    ''' <summary>Used in Workspace_Mod.PipeIndexFromTag.vb.</summary>
     Public Enum enumNode_Special_Conditions
         Not_Closed_Node
         AtModelBoundary
     End Enum
-    ''' <summary>Used in Pump.14.vb.</summary>
+    ''' <summary>Used in Pump.ParseJctTypeData.vb.</summary>
     Public Enum eParameterUnitSettings
         Pressure
         DeltaPressure
     End Enum
-    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.DesignConditionsAndMST.vb.</summary>
     Public Enum eVariablePropType
         Pipe
         PipeSegment
     End Enum
-    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.DesignConditionsAndMST.vb.</summary>
     Public Enum eViscDataType
-        NSL = 6 ' ViscosityModel.chb of the NSL scale data, as ViscosityDataChoiceEnum.NSL (SolveMod.79.vb:201 compares 6)
+        NSL = 6 ' ViscosityModel.chb of the NSL scale data, as ViscosityDataChoiceEnum.NSL (SolveMod.XTSControlValvesAndSetup.vb:201 compares 6)
     End Enum
-    ''' <summary>Used in SolveMod.85.VB.</summary>
+    ''' <summary>Used in SolveMod.ControlValveStateChange.vb.</summary>
     Public Enum ExitType
         Tabular
     End Enum
-    ''' <summary>Used in Valve.9.vb.</summary>
+    ''' <summary>Used in Valve.FillJctTypePopUp.vb.</summary>
     Public Enum exitTypeEnum
         ' The exit valve, with one pipe: the valve window writes ExitType -1 for an exit valve and 0
-        ' for an inline one (Valve_Form.13.vb), as PipeExitType.exitPressure reads it.
+        ' for an inline one (Valve_Form.TransferValveData.vb), as PipeExitType.exitPressure reads it.
         ExitType_Atm = -1
     End Enum
     ''' <summary>Used in AnalysisSetup/TransientData.vb.</summary>
     Public Enum Finite_Difference_Method
         Forward_Difference
     End Enum
-    ''' <summary>Used in Scenario.19.vb.</summary>
+    ''' <summary>Used in Scenario.CostSettingsAndProjectFluids.vb.</summary>
     Public Enum fldType
         sngLiquid
     End Enum
-    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    ''' <summary>Used in Optimization_Mod.SetupDesignVariables.vb.</summary>
     Public Enum FlowAreaTypeEnum
         Diameter
     End Enum
-    ''' <summary>Used in SOLVMOD2.14.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.JctConcentrationsAndEnthalpies.vb.</summary>
     Public Enum FlowDirectionEnum
         FORWARD_FLOW
         REVERSE_FLOW
     End Enum
-    ''' <summary>Used in Branch_Form.6.vb.</summary>
+    ''' <summary>Used in Branch_Form.TransferBranchData.vb.</summary>
     Public Enum flowEnum
         Flow
     End Enum
-    ''' <summary>Used in SolveMod.78.vb.</summary>
+    ''' <summary>Used in SolveMod.TransientUpdate.vb.</summary>
     Public Enum flowPosEnum
         ' JFlowKnown.Position: "0-Inflow; 1-Outflow" (AssignedFlow.vb:32); the window stores 1 for
-        ' outflow (AssignedFlow_Form.5.vb:50), as PosOutflow (UndeclaredConstants.vb:48).
+        ' outflow (AssignedFlow_Form.TransferFlowData.vb:50), as PosOutflow (UndeclaredConstants.vb:48).
         Outflow = 1
     End Enum
-    ''' <summary>Used in SolveMod.85.VB.</summary>
+    ''' <summary>Used in SolveMod.ControlValveStateChange.vb.</summary>
     Public Enum FlowStateType
         FlowOn
         FlowOff
     End Enum
     ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
     Public Enum FluidDatabaseEnum
-        ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb; the fluid panel's lists, AS_Fluid_GasUC.5.vb:
+        ' SystemData.DatabaseSource codes (SOLVMOD2.SprayJctAndSaturationTemp.vb; the fluid panel's lists, AS_Fluid_GasUC.FluidListsAndAliases.vb:
         ' 1 standard, 2 and 3 Chempak, 4 steam tables, 6 and 7 REFPROP). The code uses each pair
         ' only together; the second of each is taken to be the higher number.
         RENVEVIA_DATABASE = 1
@@ -223,15 +223,15 @@ Partial Module GlobalDeclarations
         SSL_NIST_DEFAULT = 7
         CREST = 4 ' shown as "ASME Steam Tables" (FluidPropertiesData.vb:624)
     End Enum
-    ''' <summary>Used in ComponentData.14.vb.</summary>
+    ''' <summary>Used in ComponentData.SystemPropertyParameters.vb.</summary>
     Public Enum FluidGammaSourceEnum
         Library
     End Enum
-    ''' <summary>Used in ComponentData.14.vb.</summary>
+    ''' <summary>Used in ComponentData.SystemPropertyParameters.vb.</summary>
     Public Enum FluidInterpolationTypeEnum
         FilteredExhaustive = 2 ' the accuracy code shown as Standard: FluidAccuracyEnum.LowAccuracy (FluidPropertiesData.vb:695)
     End Enum
-    ''' <summary>Used in ComponentData.14.vb.</summary>
+    ''' <summary>Used in ComponentData.SystemPropertyParameters.vb.</summary>
     Public Enum FluidLibrarySourceEnum
         ' SystemData.DatabaseSource codes: 2 and 3 Chempak, 6 and 7 REFPROP (as FluidDatabaseEnum);
         ' the code tests each pair only together.
@@ -240,10 +240,10 @@ Partial Module GlobalDeclarations
         REFPROP = 6
         MultiREFPROP = 7
     End Enum
-    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.InitializeAndCostDBs.vb.</summary>
     Public Enum FluidLiquidDBEnum
         ' Pipe.AmbientFluidDB: the same default ambient fluid (AIR, REFPROP ID 2810321184) is
-        ' written with 6 in Pipe_Cls.6.vb:943; 6 is REFPROP (RefProp.vb:1728).
+        ' written with 6 in Pipe_Cls.CopyDataFromGrid.vb:943; 6 is REFPROP (RefProp.vb:1728).
         FluidDBAirWater = 6
     End Enum
     ''' <summary>Used in AnalysisSetup/FluidPropertiesData.vb.</summary>
@@ -253,11 +253,11 @@ Partial Module GlobalDeclarations
         FluidEnergyBalanceSingleFluid
         FluidEnergyBalanceMultipleFluids
     End Enum
-    ''' <summary>Used in ComponentData.14.vb.</summary>
+    ''' <summary>Used in ComponentData.SystemPropertyParameters.vb.</summary>
     Public Enum FluidTypeEnum
         ' Fluid.FluidType codes, the same numbers as the top-level FluidTypeEnum: the fluid panel
         ' lists 0 user specified, 1 standard, 2 and 3 Chempak, 5 Bayer Liquor, 6 and 7 REFPROP
-        ' (AS_Fluid_GasUC.5.vb:20-135), 4 is steam (Fluid.vb:1269, Scenario.20.vb:64). The two
+        ' (AS_Fluid_GasUC.FluidListsAndAliases.vb:20-135), 4 is steam (Fluid.vb:1269, Scenario.SystemPropertiesAndGSCControl.vb:64). The two
         ' Chempak members are tested only together.
         Arrow = 1
         BayerLiquor = 5
@@ -277,40 +277,40 @@ Partial Module GlobalDeclarations
     Public Enum GammaSourceEnum
         GammaSourceUser
     End Enum
-    ''' <summary>Used in ComponentData.14.vb.</summary>
+    ''' <summary>Used in ComponentData.SystemPropertyParameters.vb.</summary>
     Public Enum GravSourceEnum
         gNewtonian
     End Enum
-    ''' <summary>Used in GSCMgr_Form.3.vb.</summary>
+    ''' <summary>Used in GSCMgr_Form.NewItemsAndTransferData.vb.</summary>
     Public Enum gscOperatorEnum
-        gscOperationEQ = 2 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342), as GSCGoalOperator
+        gscOperationEQ = 2 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.SetupAndTransferData.vb:333-342), as GSCGoalOperator
         gscOperationGE = 1
         gscOperationLE = 3
     End Enum
-    ''' <summary>Used in SOLVMOD2.13.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.HeatExchangerAndFlowGroups.vb.</summary>
     Public Enum HeatRateFlowTypeEmum
         VOLUME
         MASS
     End Enum
-    ''' <summary>Used in SOLVMOD2.13.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.HeatExchangerAndFlowGroups.vb.</summary>
     Public Enum HRCurveFitTypeEnum
-        POLYNOMIAL_FIT = 1 ' HeatRateCurveFitType: 1 polynomial, 2 data (HeatExchanger.12.vb:487-492)
+        POLYNOMIAL_FIT = 1 ' HeatRateCurveFitType: 1 polynomial, 2 data (HeatExchanger.ScenarioDataAndDefaults.vb:487-492)
         CANON_DATAFILE = 2
     End Enum
-    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.DesignConditionsAndMST.vb.</summary>
     Public Enum HTResGroupEnum
         hrgInternalConvection
         hrgAmbientConvection
     End Enum
-    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.DesignConditionsAndMST.vb.</summary>
     Public Enum HTSolvedEnum
         AllInput
     End Enum
-    ''' <summary>Used in SolveMod.26.vb.</summary>
+    ''' <summary>Used in SolveMod.PipeOptAndJctTransientOutput.vb.</summary>
     Public Enum HydPropEnum
         ptJctClosed
     End Enum
-    ''' <summary>Used in Workspace_Mod.3.vb.</summary>
+    ''' <summary>Used in Workspace_Mod.ScaleFlipAndClearObjects.vb.</summary>
     Public Enum JctEnumeration
         ' JctType codes (JunctionTypeEnum) of the junctions a Kbase selection takes.
         junctionPump = 17
@@ -320,14 +320,14 @@ Partial Module GlobalDeclarations
         junctionRegulator = 30 ' guessed: no regulator junction type here; past MaxJctType, matches none
         junctionCheckValve = 10
     End Enum
-    ''' <summary>Used in DBCreate_Cost_Form.6.vb, DesignAlertMgr_Cls.vb, ExcelExportManager.8.vb, SOLVMOD2.14.vb ….</summary>
+    ''' <summary>Used in DBCreate_Cost_Form.GridEditEvents.vb, DesignAlertMgr_Cls.vb, ExcelExportManager.TransientExport.vb, SOLVMOD2.JctConcentrationsAndEnthalpies.vb ….</summary>
     Public Enum jcttypeEnum
         ' JctObj().JctType codes, JunctionTypeEnum's numbers, each chosen by the junction data its
-        ' branch reads (SolveMod.78.vb: JTank, JFlowKnown, JPresKnown, JValve, JControlValve,
-        ' JCheckValve, JHeatExch, JSpray, JPump, JReliefValve, JThreeWayValve; SOLVMOD2.14.vb: the
+        ' branch reads (SolveMod.TransientUpdate.vb: JTank, JFlowKnown, JPresKnown, JValve, JControlValve,
+        ' JCheckValve, JHeatExch, JSpray, JPump, JReliefValve, JThreeWayValve; SOLVMOD2.JctConcentrationsAndEnthalpies.vb: the
         ' branch's FlowJct, the exit's JPresKnown and the flow junction's JTank temperature, the
         ' separator's JSeparator; Scenario.vb:515 JValve; the summaries' counts,
-        ' DesignAlertMgr_Form.4.vb:27-33).
+        ' DesignAlertMgr_Form.ObjectListAndAlertFiles.vb:27-33).
         JctNone = 0
         JctTypeConventionalControlValve = 9
         JctTypeCentPump = 17
@@ -350,7 +350,7 @@ Partial Module GlobalDeclarations
         PumpJctType = 17
         HexJctType = 15
         TankJctType = 2
-        jtypeValveRV = 27 ' the valve whose third pipe the reverse direction names (ExcelExportManager.8.vb:168)
+        jtypeValveRV = 27 ' the valve whose third pipe the reverse direction names (ExcelExportManager.TransientExport.vb:168)
         ' The valve summary's five kinds, tested only together (DesignAlertMgr_Cls.vb:922): the five
         ' valve junction types; which name is which is not shown.
         ASOVJctType = 8
@@ -358,7 +358,7 @@ Partial Module GlobalDeclarations
         RPRVJctType = 21
         SCJctType = 10
         SCRVJctType = 27
-        ' Guessed: junction kinds of no junction type here (their Case in SolveMod.78.vb is empty),
+        ' Guessed: junction kinds of no junction type here (their Case in SolveMod.TransientUpdate.vb is empty),
         ' numbered past MaxJctType (29) so that they match no stored JctType.
         JctConnectionType = 30
         JctManifold
@@ -380,12 +380,12 @@ Partial Module GlobalDeclarations
         JctFanDrum
         JctFlowSplit
     End Enum
-    ''' <summary>Used in Branch_Form.6.vb.</summary>
+    ''' <summary>Used in Branch_Form.TransferBranchData.vb.</summary>
     Public Enum junctionEventTabsEnum
         jctFirstEvent
         jctSecondEvent
     End Enum
-    ''' <summary>Used in Valve.9.vb.</summary>
+    ''' <summary>Used in Valve.FillJctTypePopUp.vb.</summary>
     Public Enum JunctionLossTypeEnum
         lossTypeEquivalentLength
         lossTypeDarby3K
@@ -398,34 +398,34 @@ Partial Module GlobalDeclarations
         lossTypeCurveFit
         lossTypePump
     End Enum
-    ''' <summary>Used in SOLVMOD2.12.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.DependentFlowUpdates.vb.</summary>
     Public Enum JunctionSpecialConditionEnum
         JCT_FREE
     End Enum
-    ''' <summary>Used in SOLVMOD2.13.vb, TeeWye_Form.4.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.HeatExchangerAndFlowGroups.vb, TeeWye_Form.ArrangementDiagramAndCopy.vb.</summary>
     Public Enum JunctionType
         Heat_Exchanger = 15 ' JctType: JunctionTypeEnum.HEAT_EXCH (its pipes 1 and 2 are the hot and cold legs)
-        jctTeeWye = 7 ' the type the tee/wye form initialises (TeeWye_Form.4.vb:414): TEE_AND_WYE
+        jctTeeWye = 7 ' the type the tee/wye form initialises (TeeWye_Form.ArrangementDiagramAndCopy.vb:414): TEE_AND_WYE
     End Enum
-    ''' <summary>Used in Valve_Form.20.vb.</summary>
+    ''' <summary>Used in Valve_Form.PctOpenGridFillAndHelp.vb.</summary>
     Public Enum JunctLossTypeEnum
         JLossTypeValveDiameter
     End Enum
-    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.InitializeAndCostDBs.vb.</summary>
     Public Enum layerDisplayEnum
-        LayerBoth = 5 ' a new pipe is shown: ShowOnWorkspace 5 (Pipe_Cls.11.vb:517), as a new junction (JunctionCommon.10.vb:339)
+        LayerBoth = 5 ' a new pipe is shown: ShowOnWorkspace 5 (Pipe_Cls.FillMDGrid.vb:517), as a new junction (JunctionCommon.InitializeAndAddPipe.vb:339)
     End Enum
-    ''' <summary>Used in SolveMod.85.VB.</summary>
+    ''' <summary>Used in SolveMod.ControlValveStateChange.vb.</summary>
     Public Enum LossType
         Tabular
     End Enum
-    ''' <summary>Used in CheckValve.3.vb, HeatExchanger.5.vb, SolveMod.55.vb.</summary>
+    ''' <summary>Used in CheckValve.ChangeParamsAndLossFactors.vb, HeatExchanger.FillJctTypeMDGrid.vb, SolveMod.TeeStraightLossRounded.vb.</summary>
     Public Enum LossTypeEnum
-        lossKvUnits = 7 ' a check valve's Kv (CheckValve.3.vb:650 converts it to Cv; CheckValve.4.vb:75)
+        lossKvUnits = 7 ' a check valve's Kv (CheckValve.ChangeParamsAndLossFactors.vb:650 converts it to Cv; CheckValve.ModelDataGridFill.vb:75)
         kOff = 1 ' Guessed
         User = 2 ' Guessed
     End Enum
-    ''' <summary>Used in Workspace_Mod.10.vb.</summary>
+    ''' <summary>Used in Workspace_Mod.JctIndexAndPopups.vb.</summary>
     Public Enum ModelStatusConstants
         Connection_Analysis_Failed
         Control_Valve_Open_When_Closed
@@ -435,11 +435,11 @@ Partial Module GlobalDeclarations
         Open_Junction
         AreaClosed
     End Enum
-    ''' <summary>Used in SolveMod.26.vb.</summary>
+    ''' <summary>Used in SolveMod.PipeOptAndJctTransientOutput.vb.</summary>
     Public Enum MultiScenDisplayEnum
         MS_CurrentScenarioOnly
     End Enum
-    ''' <summary>Used in ComponentData.14.vb.</summary>
+    ''' <summary>Used in ComponentData.SystemPropertyParameters.vb.</summary>
     Public Enum nslODEenum
         None
         NSLDuffy
@@ -453,22 +453,22 @@ Partial Module GlobalDeclarations
         FCFSlurry
         Heterogeneous
     End Enum
-    ''' <summary>Used in SolveMod.85.VB.</summary>
+    ''' <summary>Used in SolveMod.ControlValveStateChange.vb.</summary>
     Public Enum ObjectStatusType
         IgnoreObject
     End Enum
-    ''' <summary>Used in Optimization_Mod.3.vb.</summary>
+    ''' <summary>Used in Optimization_Mod.LinkGroupsAndGroupCosts.vb.</summary>
     Public Enum objJunctionType
-        jctFlowControlPump = 17 ' JctType codes by the data read (Optimization_Mod.3.vb:300): JPump, JControlValve
+        jctFlowControlPump = 17 ' JctType codes by the data read (Optimization_Mod.LinkGroupsAndGroupCosts.vb:300): JPump, JControlValve
         jctFlowControlValve = 9
     End Enum
-    ''' <summary>Used in SOLVMOD2.14.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.JctConcentrationsAndEnthalpies.vb.</summary>
     Public Enum OpenLegTypeEnum
-        ' A solver leg of a type below it is open (SOLVMOD2.14.vb counts its flow into a
+        ' A solver leg of a type below it is open (SOLVMOD2.JctConcentrationsAndEnthalpies.vb counts its flow into a
         ' junction): legtypeClosed's number, the first type that is not (SolverLegObject.legtypeEnum).
         INACTIVE = 8
     End Enum
-    ''' <summary>Used in Optimization_Mod.3.vb.</summary>
+    ''' <summary>Used in Optimization_Mod.LinkGroupsAndGroupCosts.vb.</summary>
     Public Enum OptFlagEnum
         optflagControlValveDesign
     End Enum
@@ -476,7 +476,7 @@ Partial Module GlobalDeclarations
     Public Enum OptimizeEnum
         RealDiameter
     End Enum
-    ''' <summary>Used in Pump.5.vb.</summary>
+    ''' <summary>Used in Pump.FillJctTypeGrid.vb.</summary>
     Public Enum OptimizeFlagEnum
         PrimSecOptRun
     End Enum
@@ -485,13 +485,13 @@ Partial Module GlobalDeclarations
         Minimize_Annual_Cost
         Find_best_Compromise
     End Enum
-    ''' <summary>Used in SolveMod.55.vb.</summary>
+    ''' <summary>Used in SolveMod.TeeStraightLossRounded.vb.</summary>
     Public Enum OptimizeStatus
         Normal
         ContinuousSizing
         DiscreteSizing
     End Enum
-    ''' <summary>Used in SolveMod.3.vb.</summary>
+    ''' <summary>Used in SolveMod.PipeValuesFromOutFile.vb.</summary>
     Public Enum OptPipeOutputIndexEnum
         SizeIndex
         MaxVelocity
@@ -506,11 +506,11 @@ Partial Module GlobalDeclarations
         SouthWest
         SouthEast
     End Enum
-    ''' <summary>Used in Spray_Form.3.vb.</summary>
+    ''' <summary>Used in Spray_Form.TransientMembersAndConstants.vb.</summary>
     Public Enum ParamType
         ParamTypeTime
     End Enum
-    ''' <summary>Used in SOLVMOD2.31.vb as PreferredUnits and GetCustomDisplayUnit indexes: unit families (Units_Mod.9.vb: 6 Pressure, 24 Time, 25 Heat Rate).</summary>
+    ''' <summary>Used in SOLVMOD2.CvKvFromK.vb as PreferredUnits and GetCustomDisplayUnit indexes: unit families (Units_Mod.UnitArraySetup.vb: 6 Pressure, 24 Time, 25 Heat Rate).</summary>
     Public Enum ParmIndexEnum
         parmHEATRATE = 25
         parmTIME_FOR_RPT = 24
@@ -518,76 +518,76 @@ Partial Module GlobalDeclarations
     End Enum
     ''' <summary>Used in RefProp.vb.</summary>
     Public Enum PathTypes
-        RefpropFluidsPath = 19 ' PathObj(19), set up in FileIO_Mod.7.vb
+        RefpropFluidsPath = 19 ' PathObj(19), set up in FileIO_Mod.GlobalPathSetup.vb
     End Enum
-    ''' <summary>Used in Pump.5.vb.</summary>
+    ''' <summary>Used in Pump.FillJctTypeGrid.vb.</summary>
     Public Enum PeclConfigTypeEnum
         CAVARAJAPAC
     End Enum
-    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    ''' <summary>Used in HeatExchanger.FillJctTypeMDGrid.vb.</summary>
     Public Enum PressType
         HeadLoss
     End Enum
-    ''' <summary>Used in SolveMod.92.vb.</summary>
+    ''' <summary>Used in SolveMod.AppliedStandards.vb.</summary>
     Public Enum PropertyOptionEnum
         NoTemperatureBasedProp
     End Enum
-    ''' <summary>Used in Valve.9.vb.</summary>
+    ''' <summary>Used in Valve.FillJctTypePopUp.vb.</summary>
     Public Enum PropGridPageEnum
         ' The copy level of the settings-only copy: the other junction types' CopyJctTypeFrom copy
         ' the same pressure, flow, curve-fit and reference-density settings at CopyLevel = 6
-        ' (CheckValve.9.vb, Screen_Cls.vb; JunctionCommon.CopyMeFrom passes level 6 on), and 0 is
+        ' (CheckValve.CopyAndPropertyChecks.vb, Screen_Cls.vb; JunctionCommon.CopyMeFrom passes level 6 on), and 0 is
         ' the full copy.
         Settings = 6
     End Enum
-    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    ''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
     Public Enum pumpcontrolifexceedsEnum
         pumpcontrolifalways
         pumpcontrolifexceeds
         pumpcontrolifbelow
     End Enum
-    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    ''' <summary>Used in Optimization_Mod.SetupDesignVariables.vb.</summary>
     Public Enum PumpControlTypeEnum
         PumpControlSpeed
     End Enum
-    ''' <summary>Used in Optimization_Mod.16.vb.</summary>
+    ''' <summary>Used in Optimization_Mod.SetupDesignVariables.vb.</summary>
     Public Enum PumpImpellerVariation
         Ratio
         Size
     End Enum
-    ''' <summary>Used in Pump.21.vb, Pump.5.vb.</summary>
+    ''' <summary>Used in Pump.TransientSetupAndHeadRise.vb, Pump.FillJctTypeGrid.vb.</summary>
     Public Enum PumpPressureTypeEnum
         Pressure
         Head
         MOTORPUMP
     End Enum
-    ''' <summary>Used in Pump.21.vb.</summary>
+    ''' <summary>Used in Pump.TransientSetupAndHeadRise.vb.</summary>
     Public Enum PumpRange
         WaterOperation_IntegratesHO
     End Enum
-    ''' <summary>Used in Workspace_Mod.10.vb.</summary>
+    ''' <summary>Used in Workspace_Mod.JctIndexAndPopups.vb.</summary>
     Public Enum ReliefValveStateConstants
-        Closed = 1 ' the relief valve's ValveState: 0 open (ReliefValve.9.vb:106), 1 closed (reliefvalveOpenCloseEnum)
+        Closed = 1 ' the relief valve's ValveState: 0 open (ReliefValve.JctTypeBuildAndPopUp.vb:106), 1 closed (reliefvalveOpenCloseEnum)
     End Enum
-    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.InitializeAndCostDBs.vb.</summary>
     Public Enum RestrainEnum
         RestMidClamped
     End Enum
-    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    ''' <summary>Used in HeatExchanger.FillJctTypeMDGrid.vb.</summary>
     Public Enum ReturnAreaOptionEnum
         UpPipe
         DnPipe
         UserConstantArea
         NoReturn
     End Enum
-    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.InitializeAndCostDBs.vb.</summary>
     Public Enum roughtypeEnum
         roughtypeEqLen
     End Enum
-    ''' <summary>Used in SolveMod.30.vb.</summary>
+    ''' <summary>Used in SolveMod.JctInputVars.vb.</summary>
     Public Enum scPipeSysStatEnum
-        ' A junction's ModelStatus as the output shows it after 0 "Normal" (SolveMod.30.vb:118-133): 1 closed by user,
-        ' 3 closed by a junction and 4 a breached pipe carry no flow with 1 (SolveMod.46.vb:724-729), as Mod_StatEnum's 11-13 follow.
+        ' A junction's ModelStatus as the output shows it after 0 "Normal" (SolveMod.JctInputVars.vb:118-133): 1 closed by user,
+        ' 3 closed by a junction and 4 a breached pipe carry no flow with 1 (SolveMod.JctSpecificData.vb:724-729), as Mod_StatEnum's 11-13 follow.
         scUserClosed = 1
         scUserOpened
         scJunctionClosed
@@ -599,26 +599,26 @@ Partial Module GlobalDeclarations
         scDeadendRelief
         scDecoupled
     End Enum
-    ''' <summary>Used in Valve.9.vb.</summary>
+    ''' <summary>Used in Valve.FillJctTypePopUp.vb.</summary>
     Public Enum sizeReportEnum
         SizeOnly
         ReportOnly
         ReportAndSize
     End Enum
-    ''' <summary>Used in Workspace_Form.6.vb.</summary>
+    ''' <summary>Used in Workspace_Form.MouseUpAndSelection.vb.</summary>
     Public Enum SnapToGridEnum
         SnapToGridOff
     End Enum
-    ''' <summary>Used in Pump.18.vb.</summary>
+    ''' <summary>Used in Pump.CopyJctTypeFrom.vb.</summary>
     Public Enum SolutionStatusEnum
         complete
         incomplete
     End Enum
-    ''' <summary>Used in Pump.21.vb.</summary>
+    ''' <summary>Used in Pump.TransientSetupAndHeadRise.vb.</summary>
     Public Enum SolveModeEnum
         Forward
     End Enum
-    ''' <summary>Used in SolveMod.26.vb.</summary>
+    ''' <summary>Used in SolveMod.PipeOptAndJctTransientOutput.vb.</summary>
     Public Enum SpecConditionEnum
         spc_Closed
         spc_ClosedByController
@@ -628,58 +628,58 @@ Partial Module GlobalDeclarations
         ValveNone
         ValveClosed
     End Enum
-    ''' <summary>Used in SolveMod.85.VB.</summary>
+    ''' <summary>Used in SolveMod.ControlValveStateChange.vb.</summary>
     Public Enum SpecialConditionType
         SprayNozzleEESFlowRate
     End Enum
-    ''' <summary>Used in SOLVMOD2.13.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.HeatExchangerAndFlowGroups.vb.</summary>
     Public Enum SpecialJctType
         SJ_BAD_FLAG
     End Enum
-    ''' <summary>Used in Valve.9.vb.</summary>
+    ''' <summary>Used in Valve.FillJctTypePopUp.vb.</summary>
     Public Enum specialJunctionConditionEnum
         specialJunctionCondition_None
         specialJunctionCondition_Closed
     End Enum
-    ''' <summary>Used in Workspace_Mod.10.vb.</summary>
+    ''' <summary>Used in Workspace_Mod.JctIndexAndPopups.vb.</summary>
     Public Enum SprayFlowConstants
         Spray
     End Enum
-    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.DesignConditionsAndMST.vb.</summary>
     Public Enum SystemFittingLossPressureTypeEnum
         JunctionStaticPressure
     End Enum
-    ''' <summary>Used in Pipe_Cls.4.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.DesignConditionsAndMST.vb.</summary>
     Public Enum SystemInitialFlowTypeEnum
         [Static]
         Stagnation
         Velocity
     End Enum
-    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    ''' <summary>Used in HeatExchanger.FillJctTypeMDGrid.vb.</summary>
     Public Enum TDependentPercentEnum
         Percent_Values
     End Enum
-    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    ''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
     Public Enum thermaleffectypeEnum
         thermaleffectypeAdiabatic
         thermaleffectypePolytropic
         thermaleffectypeEfficiencyData
     End Enum
-    ''' <summary>Used in SolveMod.92.vb.</summary>
+    ''' <summary>Used in SolveMod.AppliedStandards.vb.</summary>
     Public Enum TOrPOptions
         NoPropertyChange
     End Enum
-    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    ''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
     Public Enum transeventcontcomparisonEnum
         transeventCompEquals
     End Enum
-    ''' <summary>Used in Pump_Form.9.vb.</summary>
+    ''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
     Public Enum transeventparametersEnum
         testransparamRelativeAlarmState
         testransparamAbsAlarmState
         testransparamMultiCondition
     End Enum
-    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    ''' <summary>Used in HeatExchanger.FillJctTypeMDGrid.vb.</summary>
     Public Enum TransientRepeatType
         Repeat_No
     End Enum
@@ -688,19 +688,19 @@ Partial Module GlobalDeclarations
         NoTransientCondition
         IgnoreTransient
     End Enum
-    ''' <summary>Used in Branch_Form.6.vb.</summary>
+    ''' <summary>Used in Branch_Form.TransferBranchData.vb.</summary>
     Public Enum TriStateConstants
-        TriTrue = -1 ' HighlightOn is a Boolean (Valve_Form.17.vb:57): True -1, False 0
+        TriTrue = -1 ' HighlightOn is a Boolean (Valve_Form.TransientAndCostOptions.vb:57): True -1, False 0
         TriFalse = 0
     End Enum
-    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    ''' <summary>Used in HeatExchanger.FillJctTypeMDGrid.vb.</summary>
     Public Enum TSpecialConditionEnum
         NoSpecialCondition
         IgnoreTransient
     End Enum
-    ''' <summary>Used in SOLVMOD2.12.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.DependentFlowUpdates.vb.</summary>
     Public Enum TypeOfJctEnum
-        ' JctType codes (JunctionTypeEnum), by the data each branch of SOLVMOD2.12.vb reads: JPump,
+        ' JctType codes (JunctionTypeEnum), by the data each branch of SOLVMOD2.DependentFlowUpdates.vb reads: JPump,
         ' JControlValve, JSpray; the normal junction's own FlowJct is the branch's; the tank and the
         ' pressure-setting junction end a leg whose flow summation cannot fix.
         ePump = 17
@@ -711,12 +711,12 @@ Partial Module GlobalDeclarations
         eTank = 2
         ePressureControl = 4
     End Enum
-    ''' <summary>Used in Pump_Form.16.vb.</summary>
+    ''' <summary>Used in Pump_Form.ModelTabsOptionEvents.vb.</summary>
     Public Enum types
         ASCompressor
         ASPump
     End Enum
-    ''' <summary>Used in Pipe_Cls.3.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.InputProperties.vb.</summary>
     Public Enum unitsTypesEnum
         unitsCostMult
     End Enum
@@ -729,12 +729,12 @@ Partial Module GlobalDeclarations
         Pressure
         PressureDrop
     End Enum
-    ''' <summary>Used in Pipe_Cls.20.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.InitializeAndCostDBs.vb.</summary>
     Public Enum unityEnum
         UnitCost
         UnitYears
     End Enum
-    ''' <summary>Used in Pump_Form.17.vb.</summary>
+    ''' <summary>Used in Pump_Form.CategoryAndTakeoffEvents.vb.</summary>
     Public Enum UserPressureType
         BarHead
         BarSurface
@@ -749,15 +749,15 @@ Partial Module GlobalDeclarations
     Public Enum ValvePressureType
         StaticPressure
     End Enum
-    ''' <summary>Used in Workspace_Mod.10.vb.</summary>
+    ''' <summary>Used in Workspace_Mod.JctIndexAndPopups.vb.</summary>
     Public Enum ValveStateConstants
-        ' ValveState 0 open, 1 closed: the check valve (SolveMod.51.vb:744-746) and the relief valve
-        ' ("initially open" 0, ReliefValve.9.vb:106; reliefvalveOpenCloseEnum).
+        ' ValveState 0 open, 1 closed: the check valve (SolveMod.SpecialJctStatus.vb:744-746) and the relief valve
+        ' ("initially open" 0, ReliefValve.JctTypeBuildAndPopUp.vb:106; reliefvalveOpenCloseEnum).
         ValveClosed = 1
         Open = 0
         Closed = 1
     End Enum
-    ''' <summary>Used in ComponentData.14.vb.</summary>
+    ''' <summary>Used in ComponentData.SystemPropertyParameters.vb.</summary>
     Public Enum ViscosityConstantEnum
         KB
         CorrFact
@@ -767,7 +767,7 @@ Partial Module GlobalDeclarations
         Tau0
         syHB
     End Enum
-    ''' <summary>Used in Scenario.19.vb.</summary>
+    ''' <summary>Used in Scenario.CostSettingsAndProjectFluids.vb.</summary>
     Public Enum vproperty
         sngVariableProperty = 1 ' SystemData.VariableProperties 1, fluidVariablePropertiesVariable
     End Enum

@@ -2393,7 +2393,7 @@ Friend Module GlobalDeclarations
         ' member, so they match no value stored or compared elsewhere.
         GraphProfileXDistance = 31
         ' The axial X distance as GraphProfileXDistance: its callers set it against the PIPE_INTERNAL_X
-        ' positions (RENVEVIAGraphFunctions.5.vb).
+        ' positions (AFTGraphFunctions.ProfileSummaryAndForceSeries.vb).
         GraphAxialPointX = GraphProfileXDistance
     End Enum
 
@@ -2490,8 +2490,8 @@ Friend Module GlobalDeclarations
         HexEnthalpyStagRise = 11
         HexHeatInVariable = 12
         HexLast = 12
-        ' Second names used in HeatExchanger_Form.10.vb (hxNone is the Case for the heat-flow-in
-        ' type 0, and the type list runs from 0 to hxVariableTemperature) and in HeatExchanger.6.vb
+        ' Second names used in HeatExchanger_Form.LoadHexData.vb (hxNone is the Case for the heat-flow-in
+        ' type 0, and the type list runs from 0 to hxVariableTemperature) and in HeatExchanger.MDParameterValue.vb
         ' (heat rate, heat-rate table, controlled temperatures, temperature and enthalpy rise, and
         ' seven types that take secondary flow rate and inlet temperature: the exchanger types 1-6
         ' and 9; which name goes with which of those seven is a guess).
@@ -2687,8 +2687,8 @@ Friend Module GlobalDeclarations
         Control = 57
         ValveCurveCdA = 58
         FLOWSECTION = 59
-        EXITJUNCTION = PRESSURE_KNOWN ' reads JPresKnown (SOLVMOD2.14.vb:496), as GlobalDeclarations.jcttypeEnum
-        FLOWJUNCTION = TANK ' reads JTank (SOLVMOD2.14.vb:498), as GlobalDeclarations.jcttypeEnum
+        EXITJUNCTION = PRESSURE_KNOWN ' reads JPresKnown (SOLVMOD2.JctConcentrationsAndEnthalpies.vb:496), as GlobalDeclarations.jcttypeEnum
+        FLOWJUNCTION = TANK ' reads JTank (SOLVMOD2.JctConcentrationsAndEnthalpies.vb:498), as GlobalDeclarations.jcttypeEnum
         [Exit] = 62
         NoJunc = 63
         jHose = 64
@@ -2714,7 +2714,7 @@ Friend Module GlobalDeclarations
         jctAccumulator = 84
         jctBleedValve = 85
         jctFlowMeas = 86
-        jctFlowRateQ = FLOW_KNOWN ' FindKnownFlowInLeg's "Q jct" giving a set leg its flow: the assigned flow, whose legs DetermineLegStatus sets (SolveMod.63.vb:534), FlowJct signed as SetJctSpecificData sets it
+        jctFlowRateQ = FLOW_KNOWN ' FindKnownFlowInLeg's "Q jct" giving a set leg its flow: the assigned flow, whose legs DetermineLegStatus sets (SolveMod.LegStatusAndTempRange.vb:534), FlowJct signed as SetJctSpecificData sets it
         JctTypeRoe = 88
         JctTypeDemand = 89
         JctTypeCavity = 90
@@ -3845,7 +3845,7 @@ Friend Module GlobalDeclarations
         chempakLoaded = 1
         chempakNotNeeded = 2
         ' The status a failed Chempak licence leaves (CheckChempakAvailability sets 0), which the
-        ' load warning it names tests for (Scenario.6.vb:109; SolveMod.52.vb:65 tests 0).
+        ' load warning it names tests for (Scenario.LoadScenario.vb:109; SolveMod.StartSolver.vb:65 tests 0).
         ChempakStatusUnkown = 0
     End Enum
 
@@ -4150,14 +4150,14 @@ Friend Module GlobalDeclarations
         fluidPropertyPowerLawK = 10
         fluidPropertyPowerLawN = 11
         fluidPropertyMax = 11
-        ' SystemData.VariableProperties, read under this name in ComponentData.14.vb:118: the codes of
+        ' SystemData.VariableProperties, read under this name in ComponentData.SystemPropertyParameters.vb:118: the codes of
         ' fluidVariablePropertiesEnum.
         ConstantProps = 0
         VariableProps = 1
         HeatXferSinglePhase = 2
         HeatXferMultiPhase = 3
         ' The enthalpy and density table columns (ColPropertyObjIndex = ePropID.EnthalpyTable,
-        ' DensityTable, CurveFit_Form.28.vb:241-262), read through CurveFitConstant.
+        ' DensityTable, CurveFit_Form.FluidGridSetup.vb:241-262), read through CurveFitConstant.
         Pressure_EnthalpyProperty = fluidPropertyEnthalpy
         Pressure_DensityProperty = fluidPropertyDensityTable
         ' Names the code uses for which no stored value is known: numbered after the last

@@ -3,17 +3,17 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class GraphData_Form
-    ''' <summary>Used in GraphList_Form.7.vb.</summary>
+    ''' <summary>Used in GraphList_Form.CreateGraphFromWorkspace.vb.</summary>
     Public Enum MaxMinValueChoice
         SelectedOnly
     End Enum
-    ''' <summary>Used in GraphData_Form.19.vb.</summary>
+    ''' <summary>Used in GraphData_Form.PumpCurveChecksAndTransientLists.vb.</summary>
     Public Enum pumpoptEnum
         pumpSingle
         pumpMultiple
         pumpMultipleLooped
     End Enum
-    ''' <summary>Used in GraphList_Form.7.vb.</summary>
+    ''' <summary>Used in GraphList_Form.CreateGraphFromWorkspace.vb.</summary>
     Public Enum ShowAnimationUsingType
         CurrentSeries
     End Enum

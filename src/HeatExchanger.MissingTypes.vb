@@ -3,9 +3,9 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class HeatExchanger
-    ''' <summary>Used in SOLVMOD2.13.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.HeatExchangerAndFlowGroups.vb.</summary>
     Public Enum HeatModelType
-        ' HexType, HexEnum's (GlobalDeclarations.vb:2474; HeatExchanger.4.vb:149, 172): 0 heat rate, 7/8 controlled
+        ' HexType, HexEnum's (GlobalDeclarations.vb:2474; HeatExchanger.ChangeJctSpecificParams.vb:149, 172): 0 heat rate, 7/8 controlled
         ' discharge temperature static/stagnation, 10 temperature rise, 11 enthalpy rise, 12 variable heat rate;
         ' the exchanger types 1-6 and 9 take the secondary flow (which name is which: Guessed).
         FIXED_HEATRATE_PRIMARY_PIPE = 0

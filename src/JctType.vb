@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Junction types as the solver and graph code compare them with JctObj(...).JctType, numbered as
-''' JunctionTypeEnum (SolveMod.61 lists them beside the plain numbers: 1, Tank, 4, Tee, 16, Pump).
+''' JunctionTypeEnum (SolveMod.ForwardFlowAndResultChecks.vb lists them beside the plain numbers: 1, Tank, 4, Tee, 16, Pump).
 ''' </summary>
 Friend Enum JctType
     Branch = JunctionTypeEnum.BRANCH

@@ -1,7 +1,7 @@
 Partial Class JunctionCommon
     ''' <summary>
     ''' Junction output parameter IDs (indexes into ComponentData.JctOutputParams) that the solver
-    ''' names. Pstag is the junction pressure the loss table reads its units from (SolveMod.75,
+    ''' names. Pstag is the junction pressure the loss table reads its units from (SolveMod.JunctionLossToGrid.vb,
     ''' parameter 6). The difference outputs have no stored number and no case in
     ''' GetJctOutputVars, so they are numbered past the 70 junction parameters.
     ''' </summary>

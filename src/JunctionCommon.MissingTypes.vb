@@ -3,47 +3,47 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class JunctionCommon
-    ''' <summary>Used in Pump_Form.7.vb.</summary>
+    ''' <summary>Used in Pump_Form.DataOnCloseAndEfficiencyGrid.vb.</summary>
     Public Enum CopyToEnum
         CopyFullData
     End Enum
-    ''' <summary>Used in TeeWye_Form.4.vb.</summary>
+    ''' <summary>Used in TeeWye_Form.ArrangementDiagramAndCopy.vb.</summary>
     Public Enum CopyTypeEnum
         Hydraulic
     End Enum
-    ''' <summary>Used in TeeWye_Form.5.vb.</summary>
+    ''' <summary>Used in TeeWye_Form.LoadTransferAndPipeCombos.vb.</summary>
     Public Enum DesignFlagEnum
         DoNotSpecify
         SolveFlow
         Solve3Way
     End Enum
-    ''' <summary>Used in ControlValve.3.vb.</summary>
+    ''' <summary>Used in ControlValve.SolverDataSetup.vb.</summary>
     Public Enum FailureActionInletEnum
         failureNoLeakage
         failureAllowLeakage
     End Enum
-    ''' <summary>Used in ControlValve.3.vb.</summary>
+    ''' <summary>Used in ControlValve.SolverDataSetup.vb.</summary>
     Public Enum FailureActionOutletEnum
         failureAllowLeakage
         failureNoLeakage
     End Enum
-    ''' <summary>Used in SolveMod.16.vb.</summary>
+    ''' <summary>Used in SolveMod.TransientEvents.vb.</summary>
     Public Enum jcJunctionKind
-        ' JctType codes (JunctionTypeEnum), by the data each branch reads (SolveMod.16.vb:214-391).
+        ' JctType codes (JunctionTypeEnum), by the data each branch reads (SolveMod.TransientEvents.vb:214-391).
         jcPump = 17
         jcCheckValve = 10
         jcReliefValve = 21
         jcControlValve = 9
         jcValve = 8
     End Enum
-    ''' <summary>Used in SolveMod.16.vb.</summary>
+    ''' <summary>Used in SolveMod.TransientEvents.vb.</summary>
     Public Enum jcSummaryEnum
         sumPercentOpen
     End Enum
-    ''' <summary>Used in SolveMod.29.vb, SolveMod.62.vb.</summary>
+    ''' <summary>Used in SolveMod.TeeLossAndFVector.vb, SolveMod.ValveStateAndSolutionProgress.vb.</summary>
     Public Enum jcttypeEnum
-        ' JctType codes (JunctionTypeEnum), by the data each branch reads (SolveMod.29.vb: JSpray,
-        ' JReliefValve, the control valve's K; SolveMod.62.vb: the check valve's "closed" message,
+        ' JctType codes (JunctionTypeEnum), by the data each branch reads (SolveMod.TeeLossAndFVector.vb: JSpray,
+        ' JReliefValve, the control valve's K; SolveMod.ValveStateAndSolutionProgress.vb: the check valve's "closed" message,
         ' JControlValve, JReliefValve, JFlowKnown, the pump's controls).
         jctSpray = 16
         jctRVent = 21
@@ -55,20 +55,20 @@ Partial Class JunctionCommon
         jcttypeFlowPressureKnown = 3
         jcttypePump = 17
     End Enum
-    ''' <summary>Used in SolveMod.38.vb.</summary>
+    ''' <summary>Used in SolveMod.LegFlowAndPressureQueries.vb.</summary>
     Public Enum JctTypeKey
         PumpJct = 17 ' JctType: JunctionTypeEnum.PUMP (the routine reads JPump)
     End Enum
-    ''' <summary>Used in SolveMod.29.vb.</summary>
+    ''' <summary>Used in SolveMod.TeeLossAndFVector.vb.</summary>
     Public Enum jctTYTypes
         tytypTeeStraight
         tytypTeeStraightRounded
         tytypTeeAreaChange
         tytypWye
     End Enum
-    ''' <summary>Used in HeatExchanger.5.vb.</summary>
+    ''' <summary>Used in HeatExchanger.FillJctTypeMDGrid.vb.</summary>
     Public Enum JncParamPos
-        ' The heat exchanger's model-data codes (jctheatexchlistItems, HeatExchanger.12.vb:10-60), in their
+        ' The heat exchanger's model-data codes (jctheatexchlistItems, HeatExchanger.ScenarioDataAndDefaults.vb:10-60), in their
         ' order: 102 loss model ... 132 reference density, 136 transient special condition ... 148.
         HT_TYPE_OF_LOSS = 102
         HT_USER_LOSS
@@ -118,13 +118,13 @@ Partial Class JunctionCommon
         HT_NUSSELT_NO_REYNOLD_RATIO
         HT_PRIM_SIDE_CONVECTION_COEFF
     End Enum
-    ''' <summary>Used in SOLVMOD2.10.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.CompressorCalcs.vb.</summary>
     Public Enum JunctionEnumConstants
-        JctCompressor = 17 ' JctType: the pump junction, the compressor here (SOLVMOD2.12.vb:178)
+        JctCompressor = 17 ' JctType: the pump junction, the compressor here (SOLVMOD2.DependentFlowUpdates.vb:178)
         JctControlValve = 9
         JctExpansionJoint = 30 ' guessed: no junction type here; past MaxJctType, matches none
     End Enum
-    ''' <summary>Used in SolveMod.16.vb.</summary>
+    ''' <summary>Used in SolveMod.TransientEvents.vb.</summary>
     Public Enum JunctionModelStatus
         jcClosing
         jcClosed
@@ -134,16 +134,16 @@ Partial Class JunctionCommon
         jcOpening
         jcFullyOpen
     End Enum
-    ''' <summary>Used in SOLVMOD2.3.vb, SolveMod.39.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.TransferJctResultsToPipe.vb, SolveMod.FluidOutputVars.vb.</summary>
     Public Enum JunctionType
-        ' JctType codes (JunctionTypeEnum) by the data read (SolveMod.39.vb:645-707): JTank,
+        ' JctType codes (JunctionTypeEnum) by the data read (SolveMod.FluidOutputVars.vb:645-707): JTank,
         ' JPresKnown, the branch.
         GeneralClosure = 30 ' guessed: no junction type here; past MaxJctType, matches none
         VT = 2
         JP = 4
         BB = 1
     End Enum
-    ''' <summary>Used in ControlValve.3.vb.</summary>
+    ''' <summary>Used in ControlValve.SolverDataSetup.vb.</summary>
     Public Enum ModelStatusEnum
         modelStatusUndefined
         modelStatusTransientOnly
@@ -154,43 +154,43 @@ Partial Class JunctionCommon
         modelStatusSteadyAddedToTransient
         modelStatusInitialConditions
     End Enum
-    ''' <summary>Used in Pump.5.vb.</summary>
+    ''' <summary>Used in Pump.FillJctTypeGrid.vb.</summary>
     Public Enum PumpSpecialEnum
         NoData
         Off
         OffWithFlowThru
     End Enum
-    ''' <summary>Used in SolveMod.29.vb.</summary>
+    ''' <summary>Used in SolveMod.TeeLossAndFVector.vb.</summary>
     Public Enum RelValveTypes
         SewerMan
     End Enum
-    ''' <summary>Used in ControlValve.3.vb, SolveMod.62.vb.</summary>
+    ''' <summary>Used in ControlValve.SolverDataSetup.vb, SolveMod.ValveStateAndSolutionProgress.vb.</summary>
     Public Enum SpecialConditionEnum
-        ' The control valve's special conditions (ControlValve.10.vb:155-168, SpecCondEnum): 0 none, 1 closed,
+        ' The control valve's special conditions (ControlValve.ListItemsAndDataConsistency.vb:155-168, SpecCondEnum): 0 none, 1 closed,
         ' 2 fully open (no control), 6 fully open, never control.
         isClosed = 1
         isOpen = 2
         isFixed = 6
         specialconOTempClosedValve = 9 ' Guessed: no condition of this name; numbered past SpecCondEnum's
     End Enum
-    ''' <summary>Used in SolveMod.6.vb.</summary>
+    ''' <summary>Used in SolveMod.CreateLegsAndPipeHTOutput.vb.</summary>
     Public Enum specialConditionPipeSolverEnum
         SCSNone
         SCSVClosedByTransient
     End Enum
-    ''' <summary>Used in SOLVMOD2.10.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.CompressorCalcs.vb.</summary>
     Public Enum SpecialSolverConditions
         SC_None
     End Enum
-    ''' <summary>Used in SOLVMOD2.19.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.KFromCvOrKv.vb.</summary>
     Public Enum ValveTypes
-        ' JctType codes (JunctionTypeEnum) by the data each branch reads (SOLVMOD2.19.vb:148-255).
+        ' JctType codes (JunctionTypeEnum) by the data each branch reads (SOLVMOD2.KFromCvOrKv.vb:148-255).
         VALVE_ = 8
         CHECK_VALVE_ = 10
         RELIEF_VALVE_ = 21
         CONTROL_VALVE_ = 9
     End Enum
-    ''' <summary>Used in DBCustom_Mod.8.vb.</summary>
+    ''' <summary>Used in DBCustom_Mod.InsulationAndCustomJcts.vb.</summary>
     Public Enum whatCopyEnum
         none
     End Enum

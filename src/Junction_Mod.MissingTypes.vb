@@ -9,21 +9,21 @@ Partial Module Junction_Mod
         cfDienerEnum
         udefCurveXYFofPositionEnum
     End Enum
-    ''' <summary>Used in Tank_Form.12.vb.</summary>
+    ''' <summary>Used in Tank_Form.ThermoAndInitialConditions.vb.</summary>
     Public Enum eAppCode
         ECLIPSEPlus
         Forza
     End Enum
-    ''' <summary>Used in Tank_Form.12.vb.</summary>
+    ''' <summary>Used in Tank_Form.ThermoAndInitialConditions.vb.</summary>
     Public Enum eEventOperator
         ' Compared with list index 2, the "Equal To" operator (optOperatorTypeEqual; the twin forms compare 2).
         Not_Equal = 2
     End Enum
-    ''' <summary>Used in SolveMod.92.vb.</summary>
+    ''' <summary>Used in SolveMod.AppliedStandards.vb.</summary>
     Public Enum PRVLTEnum
         prvlossYES
     End Enum
-    ''' <summary>Used in CheckValve.5.vb.</summary>
+    ''' <summary>Used in CheckValve.ModelDataValues.vb.</summary>
     Public Enum specialConditionType
         Dynamic
     End Enum

@@ -473,8 +473,8 @@ Partial Friend Class MessageMgr
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
         MSG_LAST = 347
-        WARN_SPL = SoundPowerLevelExceedsGuideline ' posted for junctions above 155 dB (SOLVMOD2.35.vb:587-595)
-        cmmnOREAR = GasLaminarFlow ' posted by CheckLaminarGasFlow (SOLVMOD2.7.vb:727-761)
+        WARN_SPL = SoundPowerLevelExceedsGuideline ' posted for junctions above 155 dB (SOLVMOD2.PipeInternalVarsAndSoundPower.vb:587-595)
+        cmmnOREAR = GasLaminarFlow ' posted by CheckLaminarGasFlow (SOLVMOD2.ConcentrationAndEnthalpyUpdates.vb:727-761)
         ' Guessed: no member shows its meaning; above 346, so addMessage drops it.
         TurbEnFricATKFButLamFricDB = 350
     End Enum

@@ -279,8 +279,8 @@ Exit_Line:
 
         Select Case JunctionType
 
-            ' Each list below is the junction type whose variables GetGSCVarMaxIndex (Optimization_Mod.27.vb)
-            ' and IsValidVariableForApp (Optimization_Mod.9.vb) number the same way; the names in the
+            ' Each list below is the junction type whose variables GetGSCVarMaxIndex (Optimization_Mod.GSCGoalLookups.vb)
+            ' and IsValidVariableForApp (Optimization_Mod.DBSourcesAndValidity.vb) number the same way; the names in the
             ' comments are the kinds these cases named, which no junction of this program has.
             Case JunctionTypeEnum.None ' AdverseSourceSink: a pipe, which callers pass as 0; variables 0 to 3
                 Select Case VarIndex

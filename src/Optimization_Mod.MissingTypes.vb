@@ -3,15 +3,15 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module Optimization_Mod
-    ''' <summary>Used in SolveMod.62.vb.</summary>
+    ''' <summary>Used in SolveMod.ValveStateAndSolutionProgress.vb.</summary>
     Public Enum MethodEnum
         GAOptimization
     End Enum
-    ''' <summary>Used in SizingDesignRequirements_UC.13.vb.</summary>
+    ''' <summary>Used in SizingDesignRequirements_UC.EnumsAndLockStatus.vb.</summary>
     Public Enum objSizePanel
         DesignReqDefinePanel
     End Enum
-    ''' <summary>Used in SolveMod.92.vb.</summary>
+    ''' <summary>Used in SolveMod.AppliedStandards.vb.</summary>
     Public Enum optimizationEnum
         optNoOptimization
     End Enum

@@ -59,7 +59,7 @@ Partial Module Optimization_Mod
                 "violation of design requirements for numeric stability. It " &
                 "should not be modified to attain flexibility in the sizing solution.")
             ' 0.003: the default ResetDefaults gives the GA's and PS's twins of this tolerance
-            ' (Optimization_Mod.14.vb:384-386, with a DOT line beside them), none of which lands:
+            ' (Optimization_Mod.OptimizeContinuousAndDefaults.vb:384-386, with a DOT line beside them), none of which lands:
             ' ResetDefaults stops at its first line (DOTCtrlEPS, past this array).
             DOTCtrlData(6).ParamVal = 0.003
             DOTCtrlData(7) = New OptCtrlInfo(3,

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class OutputParameter
-    ''' <summary>Used in Output_Mod.8.vb.</summary>
+    ''' <summary>Used in Output_Mod.ChangeOutputControl.vb.</summary>
     Public Enum DisplayStatusEnum
         displaystatusInactive
         displaystatusDefault

@@ -141,7 +141,7 @@ Partial Class Pipe_Cls
         pipelistFillingDrainingGasInitialPressure = 159           'Filling/Draining Pipe Initial Gas Pressure
         pipelistFillingDrainingGasInitialTemperature = 160           'Filling/Draining Pipe Initial Gas Temperature
 
-        ' Codes that GetPipePropertiesDependentOnPipeProperty (Pipe_Cls.4.vb) chains through. They
+        ' Codes that GetPipePropertiesDependentOnPipeProperty (Pipe_Cls.DesignConditionsAndMST.vb) chains through. They
         ' take unused numbers after 160 so that no two of its Select cases share a value.
         pipelistMaterialSubType = 161
         pipelistNonCylinderDimension1 = 162

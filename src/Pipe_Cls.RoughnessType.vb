@@ -1,5 +1,5 @@
 ' Roughness (friction model) type codes compared with RoughnessType / RoughnessTypeSelect. The
-' numbers are the stored codes (see the roughness text of SolveMod.33 and Pipe_Mod.GetRoughText):
+' numbers are the stored codes (see the roughness text of SolveMod.PipeInputVars.vb and Pipe_Mod.GetRoughText):
 ' 0 absolute roughness, 1 relative roughness, 2 smooth, 3 Hazen-Williams C, 4 user friction factor,
 ' 5 and 6 fixed correlations, 7 frictionless, 8 Weymouth, 9 Panhandle, 10 constant resistance.
 ' Inside Pipe_Cls this enum is the one RoughnessTypeEnum resolves to, so it also carries the

@@ -3,16 +3,16 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module Pipe_Mod
-    ''' <summary>Used in Pipe_Cls.15.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
     Public Enum ConductivitySourceEnum
         UserSpecified
     End Enum
-    ''' <summary>Used in SolveMod.92.vb.</summary>
+    ''' <summary>Used in SolveMod.AppliedStandards.vb.</summary>
     Public Enum LossCorrelationEnum
         DataBook
         pCV
     End Enum
-    ''' <summary>Used in Pipe_Cls.15.vb.</summary>
+    ''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
     Public Enum WavespeedSourceEnum
         UserSpecified
     End Enum

@@ -3,12 +3,12 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class PumpConfig
-    ''' <summary>Used in Pump.9.vb.</summary>
+    ''' <summary>Used in Pump.EfficiencyPowerAndBEP.vb.</summary>
     Public Enum effcurveSourceCons
         effCurveEquation
         effCurveData
     End Enum
-    ''' <summary>Used in Pump.9.vb.</summary>
+    ''' <summary>Used in Pump.EfficiencyPowerAndBEP.vb.</summary>
     Public Enum pumpUnitsCons
         pumpUnitsInput
         pumpUnitsPressure

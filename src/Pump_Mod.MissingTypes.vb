@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module Pump_Mod
-    ''' <summary>Used in SOLVMOD2.26.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.CompressorDP.vb.</summary>
     Public Enum PumpPressureRiseEnum
         REFERENCE_PRESSURE_RATIO
         COMPRESSOR_PRESSURE_HEAD

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class RawDataSetMgr
-    ''' <summary>Used in Valve.8.vb.</summary>
+    ''' <summary>Used in Valve.TransientTextAndBuildData.vb.</summary>
     Public Enum ObjectType
         ValveAndSplitter
     End Enum

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class ReliefValve
-    ''' <summary>Used in SolveMod.6.vb.</summary>
+    ''' <summary>Used in SolveMod.CreateLegsAndPipeHTOutput.vb.</summary>
     Public Enum rvtypeEnum
         RV_OPEN_Renamed
     End Enum

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class Scenario
-    ''' <summary>Used in AnalysisSetup_Form.8.vb.</summary>
+    ''' <summary>Used in AnalysisSetup_Form.SameAsParentAndSectionViews.vb.</summary>
     Public Enum GoalSeekSameAsParentSection
         Variables
         NumericalControls

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class ScenarioManager
-    ''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+    ''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
     Public Enum eScenarioNumber
         ONLY_ONE
     End Enum

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class SelectSpecial_Form
-    ''' <summary>Used in GraphData_Form.6.vb.</summary>
+    ''' <summary>Used in GraphData_Form.SelectionButtonsAndLegend.vb.</summary>
     Public Enum AllowObjType
         ' Numbers are the AllowOnlyObjType codes: 1 junctions only, 2 pipes only.
         AllowOnlyJunctions = 1

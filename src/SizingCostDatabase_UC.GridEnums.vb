@@ -113,8 +113,8 @@ Partial Friend Class SizingCostDatabase_UC
         colDurationStartCol = 11
         colDurationEndCol = 12
 
-        ' Names used by SizingCostDatabase_UC.3.vb and .6.vb for the pipes-tab columns, set from
-        ' the pipe layout built in SizingCostDatabase_UC.4.vb (0 group, 1 apply to group, 2-5 the
+        ' Names used by SizingCostDatabase_UC.FormSetup.vb and SizingCostDatabase_UC.GridCheckBoxStates.vb for the pipes-tab columns, set from
+        ' the pipe layout built in SizingCostDatabase_UC.ModifyHeaderAndAssignRows.vb (0 group, 1 apply to group, 2-5 the
         ' four multipliers in order, 6 apply to group, 7 Full / 8 Partial radios, 9 Start, 10 End).
         ' The cost set number is the cell data of the group column.
         colCostSetNumber = 0

@@ -30,7 +30,7 @@ Partial Friend Class SizingDesignRequirements_UC
         ''' Alias for the last column, the units column, for use as an upper bound.
         ''' </summary>
         grdDRColMax = grdDRColValueUnits
-        ' Second set of names used by the cell-edit handler in SizingDesignRequirements_UC.12.vb,
+        ' Second set of names used by the cell-edit handler in SizingDesignRequirements_UC.ApplicationMatrixAndEditor.vb,
         ' matched by what each of its cases does: colLoc reloads the location and max/min lists
         ' (a new parameter), colMinVal/colMaxVal re-derive the type from the combo (as
         ' DetermineNewParameterTypeIndex does for Location and Max/Min), colParam does nothing (values

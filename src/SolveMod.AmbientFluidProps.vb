@@ -1,7 +1,7 @@
 Partial Module SolveMod
     ''' <summary>
     ''' Ambient fluid properties in the argument order of the ambient convection code
-    ''' (SolveMod.65): density, specific heat, viscosity, thermal conductivity, viscosity for
+    ''' (SolveMod.PipeHTNonDimNumbers.vb): density, specific heat, viscosity, thermal conductivity, viscosity for
     ''' natural convection and expansion coefficient. ViscosityNC gets the same viscosity.
     ''' </summary>
     Private Sub CalcAmbientFluidProps(ByRef Pipe As Integer, ByRef Temperature As Double, ByRef Density As Single,

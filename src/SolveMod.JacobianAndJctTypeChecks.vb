@@ -748,7 +748,7 @@ Partial Module SolveMod
                                     FirstKnownFlowFound += 1
                                     KnownFlow += SolverLegObj(PipeIndex).FlowLeg * Math.Sign(JctObj(jct).LegsAtJctSigned(PipeInJctIndex))
                                     KnownFlowUser += SolverLegObj(PipeIndex).FlowLegUserUnits * CommonNumbers.Sign(JctObj(jct).LegsAtJctSigned(PipeInJctIndex), True)
-                                    ' Below: a balanced neighbour, not a variable one (its flow is unknown), as in SolveMod.56.vb's twin test (>= 2).
+                                    ' Below: a balanced neighbour, not a variable one (its flow is unknown), as in SolveMod.WallTempAndClosedLegs.vb's twin test (>= 2).
                                 ElseIf SolverLegObj(PipeIndex).LegType >= SolverLegObject.legtypeEnum.legtypeDependentIndirect And Not SolverLegObj(PipeIndex).LegType = SolverLegObject.legtypeEnum.legtypeTopping And (Not JctIsPRV(jct) And Not JctIsPSV(jct) And Pump_Mod.PumpCtrlState(jct) <= 4) Then
                                     SecondKnownFlowFound += 1
                                     KnownFlow += SolverLegObj(PipeIndex).FlowLeg * Math.Sign(JctObj(jct).LegsAtJctSigned(PipeInJctIndex))

@@ -395,7 +395,7 @@ Partial Module SolveMod
                         ' A valve with more than one pipe that was discarded by convergence aid is
                         ' only tagged; its legs are not closed. A valve closed in its window (special
                         ' condition 1) closes the leg it sits in, as LegClosedByInternalJct
-                        ' (SOLVMOD2.24.vb) takes a closed leg's inner junction in condition 1 to be.
+                        ' (SOLVMOD2.MachAndMarchFlowCalcs.vb) takes a closed leg's inner junction in condition 1 to be.
                         If .JctType = IOFlowModule.ObjectTypeEnum.otJctValve And .NumberOfPipes > 1 And .SpecialConditionSolver <> 1 Then
                             JctStatus = 0
                             If .ModelStatus = IOFlowModule.Mod_StatEnum.discardedByConvergeAid Then .JctClosedBy = "J" & ToSTR(.Number)

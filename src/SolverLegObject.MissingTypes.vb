@@ -3,15 +3,15 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class SolverLegObject
-    ''' <summary>Used in SolveMod.29.vb.</summary>
+    ''' <summary>Used in SolveMod.TeeLossAndFVector.vb.</summary>
     Public Enum chokeStatEnum
         chokedOff
     End Enum
-    ''' <summary>Used in SolveMod.29.vb.</summary>
+    ''' <summary>Used in SolveMod.TeeLossAndFVector.vb.</summary>
     Public Enum critPressEnum
         PipeIsCriticalNormal
     End Enum
-    ''' <summary>Used in SOLVMOD2.13.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.HeatExchangerAndFlowGroups.vb.</summary>
     Public Enum statusEnum
         statusUnknown
         statusOpen

@@ -487,15 +487,15 @@ Class SolverLegObject
         ' Names the code uses for which no stored value is known: numbered after the last
         ' member, so they match no value stored or compared elsewhere.
         legtypeKnownDirect = 10
-        ' The first leg type MapFlowGroups (SOLVMOD2.24.vb) groups by its flow path: above the
+        ' The first leg type MapFlowGroups (SOLVMOD2.MachAndMarchFlowCalcs.vb) groups by its flow path: above the
         ' dependent legs, whose own branch follows it, and not above the summed leg, which
         ' SetFlowGroup groups as it does the set internal one, so it is legtypeSummed's number.
         legtypeArbitrary = 4
-        ' The first leg type of known flow: ReCalcFlowGroups (SOLVMOD2.13.vb) works out the
+        ' The first leg type of known flow: ReCalcFlowGroups (SOLVMOD2.HeatExchangerAndFlowGroups.vb) works out the
         ' pressures of the dependent and inflow groups' legs from their flows, types from it up to
         ' legtypeClosed, so it is legtypeDependent's number.
         legClosed_Pressure = 1
-        ' An unknown-flow (variable) leg: SolveMod.57.vb takes types below it as known flows and
+        ' An unknown-flow (variable) leg: SolveMod.UpdateFlowsAndPressures.vb takes types below it as known flows and
         ' solves the rest, so it is legtypeVariable's number.
         legtypeUnknownFwd = 0
         legtypePipeSumDependent = 14

@@ -3,12 +3,12 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class Tank
-    ''' <summary>Used in SOLVMOD2.34.vb.</summary>
+    ''' <summary>Used in SOLVMOD2.TransientTankUpdate.vb.</summary>
     Public Enum FiniteTankAllowableType
         InfiniteUpperSource
         FiniteDepth
     End Enum
-    ''' <summary>Used in SolveMod.61.vb.</summary>
+    ''' <summary>Used in SolveMod.ForwardFlowAndResultChecks.vb.</summary>
     Public Enum TankTypes
         TankTypeNormal
     End Enum

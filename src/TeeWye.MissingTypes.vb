@@ -3,15 +3,15 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Class TeeWye
-    ''' <summary>Used in Graphics.9.vb.</summary>
+    ''' <summary>Used in Graphics.TeeWyeAutoArrangement.vb.</summary>
     Public Enum loss
         TeeWyeOnly
     End Enum
-    ''' <summary>Used in SolveMod.84.vb.</summary>
+    ''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
     Public Enum LossTypeEnum
         CorrectionFactor
     End Enum
-    ''' <summary>Used in TeeWye_Form.5.vb.</summary>
+    ''' <summary>Used in TeeWye_Form.LoadTransferAndPipeCombos.vb.</summary>
     Public Enum TeeWyeTypeIntEnum
         typeSharp
         typeRounded

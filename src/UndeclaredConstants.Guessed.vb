@@ -6,7 +6,7 @@
 ''' </summary>
 Friend Module UndeclaredConstantsGuessed
 
-    ' First used in Graphics.11.vb.
+    ' First used in Graphics.GraphDataClassesAndAnimation.vb.
     Friend Const LAYERID_NULL_VALUE As Integer = 0
 
     ' First used in AS_CostUC.vb.
@@ -36,22 +36,22 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const COMPLEXITY_ENTERPRISE As Integer = 0
 
     ' First used in Bend.vb.
-    Friend Const roughnessTypeScaleOnly As Integer = 3 ' not a guess: Hazen-Williams, the roughness type whose C the fitting tables take (Valve_Cls_A.vb, Valve.10.vb)
+    Friend Const roughnessTypeScaleOnly As Integer = 3 ' not a guess: Hazen-Williams, the roughness type whose C the fitting tables take (Valve_Cls_A.vb, Valve.LossFactorAndMultipliers.vb)
     Friend Const elbowlosstype3KDarbySpecify As Integer = 16 ' the elbow's user 3-K (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser)
 
     ' First used in AssignedPressure.vb.
     Friend Const GSC_PRESSURE As Integer = 0
-    Friend Const GSC_TEMP As Integer = 2 ' not a guess: an assigned pressure's variable 2 is its temperature (GetGSCVarText, Optimization_Mod.16.vb TemperatureSolver)
-    Friend Const GSC_ELEVATION As Integer = 1 ' not a guess: variable 1 is its elevation (GetGSCVarText, Optimization_Mod.16.vb JctElevation)
+    Friend Const GSC_TEMP As Integer = 2 ' not a guess: an assigned pressure's variable 2 is its temperature (GetGSCVarText, Optimization_Mod.SetupDesignVariables.vb TemperatureSolver)
+    Friend Const GSC_ELEVATION As Integer = 1 ' not a guess: variable 1 is its elevation (GetGSCVarText, Optimization_Mod.SetupDesignVariables.vb JctElevation)
 
-    ' First used in AssignedPressure_Form.3.vb.
+    ' First used in AssignedPressure_Form.TransientTransferAndFormEvents.vb.
     Friend Const copyjctotherdata As Integer = 0
     Friend Const copyjcttoformdata As Integer = 1
 
     ' First used in BatchManager_Form.vb.
     Friend Const EnableHPTFeatures As Boolean = False ' guess: optional features off
 
-    ' First used in AssignedFlow_Form.4.vb.
+    ' First used in AssignedFlow_Form.LoadFlowData.vb.
     Friend Const reviewNone As Integer = 0
     Friend Const TransEvent_Multi_Condition As Integer = 1
     Friend Const TransEvent_TimerElapsed As Integer = 2
@@ -91,13 +91,13 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const REC_CHANNEL As Integer = 24
     Friend Const COILED_PIPE As Integer = 25
 
-    ' First used in Units_Mod.12.vb.
+    ' First used in Units_Mod.CvKvAndUnitFilters.vb.
     Friend Const NumUnitFamilies As Integer = 45 ' unit families 0 (Length) to 44 (Sound Power Level)
 
-    ' First used in ComponentData.11.vb.
-    Friend Const UnitTypesLastItem As Integer = 44 ' the last unit family: PreferredUnits(44) (ComponentData.17.vb:156), NumUnitFamilies - 1
+    ' First used in ComponentData.SystemAndWorkspaceDefaults.vb.
+    Friend Const UnitTypesLastItem As Integer = 44 ' the last unit family: PreferredUnits(44) (ComponentData.PulsationAndWorkspaceInfo.vb:156), NumUnitFamilies - 1
 
-    ' First used in Workspace_Mod.10.vb.
+    ' First used in Workspace_Mod.JctIndexAndPopups.vb.
     Friend Const AllwaysSearchByIndex As Integer = 0
 
     ' First used in CommonStrings.vb. ActionType: 1 add set, 2 update, 3 compare, 4 delete
@@ -113,7 +113,7 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in CostControl_Form.vb.
     Friend Const poweruptoEnum As Integer = 0
 
-    ' First used in DBCustom_Mod.6.vb.
+    ' First used in DBCustom_Mod.ReadCostsAndAddLosses.vb.
     ' DBLoss: the additional losses' library section (dbFieldTypes.dbFieldCustomFittingLoss, as
     ' dbInputDataType.dbAllJunctionLossCstmFitLoss). DBMaster and DBLibFromModel are compared with a
     ' source type (ReadAddLosses' read-only items) and with a category (the cost readers): DBLibFromModel
@@ -130,9 +130,9 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const DBEnergyFromModel As Integer = 5
     Friend Const DBJctCosts As Integer = 11
 
-    ' First used in ControlValve.9.vb. The control valve's LossType (ControlValve.2.vb:105-123):
-    ' 0 Cv and 7 Kv with a full-open xT (a Kv rate is converted to Cv, ControlValve.9.vb:603),
-    ' 1 K without one; its ValveType PRV is 0 (ControlValve_Form.9.vb:243-252).
+    ' First used in ControlValve.PropertyChecksAndScenarioData.vb. The control valve's LossType (ControlValve.JctTypeGridAndFullyOpenK.vb:105-123):
+    ' 0 Cv and 7 Kv with a full-open xT (a Kv rate is converted to Cv, ControlValve.PropertyChecksAndScenarioData.vb:603),
+    ' 1 K without one; its ValveType PRV is 0 (ControlValve_Form.JctLoadAndDataTransfer.vb:243-252).
     Friend Const lossconstK As Integer = 0
     Friend Const pvTPRV As Integer = 0
     Friend Const lossconstKV As Integer = 7
@@ -150,8 +150,8 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const valveClosing As Integer = 14
     Friend Const valveOpening As Integer = 15
 
-    ' First used in CurveFit_Form.23.vb.
-    ' The fluid property of the table columns, as fluidPropertyTypeEnum (CurveFit_Form.23.vb:214).
+    ' First used in CurveFit_Form.ShowFluidPropertyData.vb.
+    ' The fluid property of the table columns, as fluidPropertyTypeEnum (CurveFit_Form.ShowFluidPropertyData.vb:214).
     Friend Const Pressure_EnthalpyProperty As Integer = fluidPropertyTypeEnum.Pressure_EnthalpyProperty
     Friend Const Pressure_DensityProperty As Integer = fluidPropertyTypeEnum.Pressure_DensityProperty
     ' Guessed from here on: only tab labels; which property each names is not shown.
@@ -160,17 +160,17 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const Temperature_Quality_EnthalpyProperty As Integer = 4
     Friend Const Temperature_Quality_SpecificVolumeProperty As Integer = 5
 
-    ' First used in Workspace_Mod.8.vb.
-    Friend Const flowknownDownstream As Integer = PositionType.Out ' JFlowKnown.Position 1, outflow: the junction downstream of its one pipe (AssignedFlow_Form.5.vb:50, .4.vb:35-42)
-    Friend Const vtypeExit As Integer = ReliefValveTypeConstants.Exit ' the relief valve at exit, type 2, takes one pipe (ReliefValve.10.vb:212, .5.vb:160-165)
-    Friend Const septypeInternal As Integer = 1 ' the separator window's internal option has tag 1, external 0 (Separator_Form.3.Designer.vb:436, 451)
-    Friend Const exittypeDischargeToAtm As Integer = GlobalDeclarations.exitTypeEnum.ExitType_Atm ' the valve window stores -1 for an exit valve (Valve_Form.13.vb:261, Valve.9.vb:669)
+    ' First used in Workspace_Mod.JctSpecFormAndSwitch.vb.
+    Friend Const flowknownDownstream As Integer = PositionType.Out ' JFlowKnown.Position 1, outflow: the junction downstream of its one pipe (AssignedFlow_Form.TransferFlowData.vb:50, AssignedFlow_Form.LoadFlowData.vb:35-42)
+    Friend Const vtypeExit As Integer = ReliefValveTypeConstants.Exit ' the relief valve at exit, type 2, takes one pipe (ReliefValve.CopyAndPropertyChecks.vb:212, ReliefValve.FillJctTypeMDGrid.vb:160-165)
+    Friend Const septypeInternal As Integer = 1 ' the separator window's internal option has tag 1, external 0 (Separator_Form.InitializeComponent.Designer.vb:436, 451)
+    Friend Const exittypeDischargeToAtm As Integer = GlobalDeclarations.exitTypeEnum.ExitType_Atm ' the valve window stores -1 for an exit valve (Valve_Form.TransferValveData.vb:261, Valve.FillJctTypePopUp.vb:669)
 
     ' First used in DatabaseObject.vb.
     Friend Const UseModifyOnFirstCopy As Integer = 0
     Friend Const NumJctTypes As Integer = JunctionTypeEnum.MaxJctType ' the loops run over junction types 1 to it
     ' A section list value above 200 is the component section of junction type value - 200
-    ' (DBManager_Form.5.vb:348, .7.vb:768).
+    ' (DBManager_Form.DBSectionItems.vb:348, DBManager_Form.AvailableDBTrees.vb:768).
     Friend Const JctTypeListStartVal As Integer = 200
 
     ' First used in DeadEnd.vb.
@@ -178,13 +178,13 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const PresentStatus As Integer = 1
     Friend Const NotPresentStatus As Integer = 2
 
-    ' First used in SolveMod.11.vb. A junction's ModelStatus: 0 normal, 1 closed by user
-    ' (scPipeSysStatEnum, SolveMod.30.vb:118-133; SolveMod.46.vb:724-729 gives 1, 3, 4 no flow).
+    ' First used in SolveMod.ValveSumOutputVars.vb. A junction's ModelStatus: 0 normal, 1 closed by user
+    ' (scPipeSysStatEnum, SolveMod.JctInputVars.vb:118-133; SolveMod.JctSpecificData.vb:724-729 gives 1, 3, 4 no flow).
     Friend Const gJCT_STATUS_CLOSED As Integer = 1
     Friend Const gJCT_STATUS_FULL_OPEN_COMPLETE_LIQ_PKG As Integer = 20 ' Guessed: no status of this name; numbered past the statuses shown
     Friend Const gJCT_STATUS_FULL_OPEN_COMPLETE_GAS_PKG As Integer = 21 ' Guessed: no status of this name; numbered past the statuses shown
 
-    ' First used in SolveMod.15.vb. Done statuses are 1 and not-done 0 (SolveMod.7.vb sets and tests
+    ' First used in SolveMod.TextOnlyVarsAndSolverSetup.vb. Done statuses are 1 and not-done 0 (SolveMod.PipeHTOutputVars.vb sets and tests
     ' LegDoneStatus 1/0 and JctDoneStatus as a Boolean).
     Friend Const NowDone As Integer = 1
     Friend Const NotDone As Integer = 0
@@ -205,19 +205,19 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in Group_Cls.vb.
     Friend Const FwCodeCode As Integer = 0
 
-    ' First used in HeatExchanger_Form.11.vb.
+    ' First used in HeatExchanger_Form.TransferAndUnloadHexData.vb.
     Friend Const ZERO_INTEGER As Integer = 0 ' zero
 
-    ' First used in Junction_Mod.10.vb.
+    ' First used in Junction_Mod.CurveDisplayAndParamText.vb.
     Friend Const UNUSED_INITIAL_FLOW_VALUE As Integer = 0
 
     ' First used in JoinPipes_Form.vb.
     Friend Const fSolverReady As Integer = 0
 
-    ' First used in ModelDataControl_Form.2.vb.
+    ' First used in ModelDataControl_Form.FormatAndColorButtons.vb.
     Friend Const ALIGNCENTERCENTER As Integer = 0
 
-    ' First used in Junction_Mod.2.vb.
+    ' First used in Junction_Mod.CostInfoAndEventText.vb.
     Friend Const ComponentLossTypeEnumError As Integer = 0
     Friend Const dsCompGEPressureSpecificTypeEnumHead As Integer = 1
     Friend Const dsCompGEPressureSpecificTypeEnumStatic As Integer = 2
@@ -231,7 +231,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const ComponentTypeButterflyValve As Integer = 10
     Friend Const ComponentTypeBallValve As Integer = 11
 
-    ' First used in JunctionCommon.17.vb.
+    ' First used in JunctionCommon.DataConsistencyChecks.vb.
     ' JctType codes (JunctionTypeEnum), by the data each case reads: JBranch, JTank, JPresKnown,
     ' JTeeWye.
     Friend Const jtBranch As Integer = JunctionTypeEnum.BRANCH
@@ -241,21 +241,21 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const wyCrane As Integer = 4
     Friend Const modError As Integer = 5
 
-    ' First used in Junction_Mod.4.vb.
+    ' First used in Junction_Mod.LossInputsAndTypeTexts.vb.
     ' JctType codes of the "complex" junctions that hold up to three pipes (JunctionTypeEnum).
     Friend Const cWye As Integer = JunctionTypeEnum.TEE_AND_WYE
     Friend Const cBranch As Integer = JunctionTypeEnum.BRANCH
 
-    ' First used in HeatExchanger_Form.3.vb.
+    ' First used in HeatExchanger_Form.ArrangeFormAndTubeData.vb.
     Friend Const modFrictionValue As Integer = 0
     Friend Const modFrictionE As Integer = 1
 
-    ' First used in SolveMod.31.vb. Junction output parameter numbers, as the program's API catalogue
-    ' gives them (APIParamJunctionCommonOutputEquivalentInternalId, AFTAPIParameters.7.vb: 1-6
-    ' pressures and losses, 7-11 grade lines and head loss (SolveMod.31.vb's Case 7 to 11), 12-16
+    ' First used in SolveMod.JctOutputVars.vb. Junction output parameter numbers, as the program's API catalogue
+    ' gives them (APIParamJunctionCommonOutputEquivalentInternalId, AFTAPIParameters.SlurryForcesJunctionOutputs.vb: 1-6
+    ' pressures and losses, 7-11 grade lines and head loss (SolveMod.JctOutputVars.vb's Case 7 to 11), 12-16
     ' temperatures, 17-21 enthalpies, 27-30 flows, 34-36 area, heat rate, elevation, 38 K, 43 cost,
     ' 45-51 restriction values and outlet elevation, 54-58, 64-67, 69-70), matched by what each case
-    ' of SolveMod.31.vb computes and converts. The last seven have no catalogue number: numbered after
+    ' of SolveMod.JctOutputVars.vb computes and converts. The last seven have no catalogue number: numbered after
     ' it (70), so they match none.
     Friend Const OutIndexToPressure1 As Integer = 1
     Friend Const OutindexToAmbPress1 As Integer = 64
@@ -308,20 +308,20 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const OutIndexToSoundPowerLevel As Integer = 69
     Friend Const OutIndexToExpansibility As Integer = 70
 
-    ' First used in Junction_Mod.9.vb.
+    ' First used in Junction_Mod.EquationImageAndFinalXfer.vb.
     Friend Const frmID_ModelData As Integer = 0
 
-    ' First used in MDI_Form.22.vb.
+    ' First used in MDI_Form.SearchAndToolEvents.vb.
     Friend Const ForceANSforFluid As Integer = 0
     Friend Const NotepadLT As Integer = 1
     Friend Const FP2000 As Integer = 2
     Friend Const FPM As Integer = 3
 
-    ' First used in Optimization_Mod.26.vb.
+    ' First used in Optimization_Mod.ContinuousDataToPipes.vb.
     Friend Const RectangularGeometry As Integer = 0
     Friend Const CircularGeometry As Integer = 1
 
-    ' First used in SolveMod.41.vb.
+    ' First used in SolveMod.CostReport.vb.
     Friend Const optcostValueMaterial As Integer = 0
     Friend Const optcostValueInstallation As Integer = 1
     Friend Const optcostValueMaintenance As Integer = 2
@@ -332,12 +332,12 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const optcostValuePipeFluidWeight As Integer = 7
     Friend Const CurrentProblemId As Integer = 8
 
-    ' First used in Optimization_Mod.4.vb.
+    ' First used in Optimization_Mod.CalcAllCosts.vb.
     Friend Const sysAnnulus As Integer = 0
     Friend Const optcostcatPipe As Integer = 1
     Friend Const optcostcatAddLoss As Integer = 2
 
-    ' First used in SolveMod.45.vb.
+    ' First used in SolveMod.FlowPathsAndIterateForm.vb.
     Friend Const CONTROL_VALVE_FLOW_RATE As Integer = 0
     Friend Const CONTROL_VOLUME_FLOW As Integer = 1
     Friend Const CONTROL_VALVE_STATE_CLOSED As Integer = 2
@@ -353,7 +353,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const MODEL_STATUS_USER_CLOSED As Integer = 12
     Friend Const MODEL_STATUS_SOLVER_CLOSED As Integer = 13
 
-    ' First used in GraphData_Form.31.vb.
+    ' First used in GraphData_Form.PvSTabAndScenarioSelection.vb.
     ' JctType codes: the three that name a junction type here take its number (JunctionTypeEnum);
     ' the others name none, so they are numbered past MaxJctType (29) and match no junction.
     Friend Const JCT_Heatex As Integer = JunctionTypeEnum.HEAT_EXCH
@@ -387,17 +387,17 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in Optimization_Mod.vb.
     Friend Const CNLSPError As Integer = 0
 
-    ' First used in Workspace_Layers_Module.2.vb.
+    ' First used in Workspace_Layers_Module.StandardLayersAndTextParams.vb.
     Friend Const SHOW_IN_NO_SCENARIOS As Integer = 0
 
-    ' First used in UserOptions_Form.3.vb.
+    ' First used in UserOptions_Form.PageSelectAndDefaults.vb.
     Friend Const NumberOfUnitFamilies As Integer = 45 ' unit families 0 (Length) to 44 (Sound Power Level)
 
     ' First used in UndefinedObjects_UC.vb.
-    Friend Const MaxPropsPerItem As Integer = 100 ' the largest property-check list an item keeps (Pump.9.vb:124)
+    Friend Const MaxPropsPerItem As Integer = 100 ' the largest property-check list an item keeps (Pump.EfficiencyPowerAndBEP.vb:124)
 
-    ' First used in Valve_Form.11.vb. The valve's LossType codes that its window writes
-    ' (Valve_Form.13.vb:114-131: Cv 0, Kv 7, K 1 from either source, resistance curve 3,
+    ' First used in Valve_Form.LoadValveData.vb. The valve's LossType codes that its window writes
+    ' (Valve_Form.TransferValveData.vb:114-131: Cv 0, Kv 7, K 1 from either source, resistance curve 3,
     ' equivalent length 10, Darby 3K 9, reduced port 13); the varying Cv and K take
     ' lossModelEnum's Cv polynomial (5) and K variable (2). The user's equivalent length type is
     ' also 3 (equivLengthLossTypeValveEnum.equivLengthLossTypeValveUser).
@@ -419,10 +419,10 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const adFixedLength As Integer = 0
     Friend Const adVariableLength As Integer = 1
 
-    ' First used in Tank_Form.11.vb.
+    ' First used in Tank_Form.LoadAndTransientGridEvents.vb.
     Friend Const hydTypeAll As Integer = 0
 
-    ' First used in VisualReportControl_Form.5.vb.
+    ' First used in VisualReportControl_Form.ColorMapButtonsAndLoad.vb.
     Friend Const COND_GT As Integer = 0
     Friend Const COND_LT As Integer = 1
     Friend Const COND_LE As Integer = 2
@@ -436,12 +436,12 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const TransientListBoxs As Integer = 2
     Friend Const InputOnly As Integer = 0
     ' OutputData.IsThereOutput's "no output" value: results are deleted by setting it to 0
-    ' (SolveMod.52.vb), and callers test "IsThereOutput = 0" for none (GraphData_Form.9.vb).
+    ' (SolveMod.StartSolver.vb), and callers test "IsThereOutput = 0" for none (GraphData_Form.FlowPathAndProfileGrid.vb).
     Friend Const DoesNotExist As Integer = 0
     Friend Const DefaultComplexity As Integer = 10
     Friend Const DBC_VisualReport As Integer = 11
 
-    ' First used in Tank.3.vb.
+    ' First used in Tank.JctTypeMDHeader.vb.
     Friend Const TankTypeParam As Integer = 0
     Friend Const LiqLevelParam As Integer = 1
     Friend Const FluidParam As Integer = 2
@@ -472,10 +472,10 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const SizingLevelParam As Integer = 27
     Friend Const CostCurvesParam As Integer = 28
 
-    ' First used in UserOptions_Form.5.vb.
+    ' First used in UserOptions_Form.LoadGeneralAndUnitOptions.vb.
     Friend Const NUM_UNITS_IN_UNITFAMILY_ARRAY As String = "NUM_UNITS_IN_UNITFAMILY_ARRAY"
 
-    ' First used in SolveMod.57.vb.
+    ' First used in SolveMod.UpdateFlowsAndPressures.vb.
     Friend Const FirstSolve As Integer = 0
     Friend Const VAPOR As Integer = 1
     Friend Const WATER_FLUID As Integer = 2
@@ -497,13 +497,13 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const REFPROP_FLUID As Integer = 18
     Friend Const CUSTOM As Integer = 19
 
-    ' First used in SizingSummary_Form.3.vb.
+    ' First used in SizingSummary_Form.PipeCostDBLinksAndLoad.vb.
     Friend Const PipeCostsDBField As Integer = 0
     Friend Const FittingLossCostsDBField As Integer = 1
     Friend Const JctCostsDBField As Integer = 2
     Friend Const ElecEnergyCostsDBField As Integer = 3
 
-    ' First used in SolveMod.61.vb.
+    ' First used in SolveMod.ForwardFlowAndResultChecks.vb.
     Friend Const flowAtEnd As Integer = 0
 
     ' First used in ValveData.vb.
@@ -512,12 +512,12 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in MDI_Form.MNU_Arrange.vb.
     Friend Const NumRENVEVIAToolbars As Integer = 0
 
-    ' First used in SolveMod.80.vb.
+    ' First used in SolveMod.AccumulatedAndValveTransient.vb.
     Friend Const objparamBase1 As Integer = 0
     Friend Const objparamJctSolutionStatus As Integer = 1
     Friend Const objparamJctSummaryStatus As Integer = 2
 
-    ' First used in ScenarioManager.10.vb.
+    ' First used in ScenarioManager.DeleteLoadAndConvert.vb.
     Friend Const DeletedTaggedObject As String = "DeletedTaggedObject"
 
     ' First used in RefProp.vb.
@@ -527,15 +527,15 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const BarPerMpa As Double = 10 ' physical conversion
     Friend Const PsiaPerBar As Double = 14.503773773 ' physical conversion
 
-    ' First used in Screen_Form.5.vb.
+    ' First used in Screen_Form.ConstantsAndLossGrids.vb.
     Friend Const RANGE_ZERO As Integer = 0
     Friend Const RANGE_LOW As Integer = 1
 
-    ' First used in SolveMod.86.vb. The jtyp* constants are compared with JctType beside
+    ' First used in SolveMod.DesignVariableUpdates.vb. The jtyp* constants are compared with JctType beside
     ' JunctionTypeEnum's members: those naming a junction type take its number. The special
     ' conditions are SpecCondEnum's (0 none, 1 closed, 3/4 side 1/2 closed); the curve pump's
     ' PumpType is 0 (PumpTypeEnum.PumpTypeCurve), the compressor's 6 (design volume flow times
-    ' density, as SolveMod.46.vb:459 takes type 6).
+    ' density, as SolveMod.JctSpecificData.vb:459 takes type 6).
     Friend Const specConSolverDesignVariable As Integer = 0
     Friend Const specConClosedBranch As Integer = 1
     Friend Const jtypHGL As Integer = 60 ' Guessed: no junction type of this name; numbered past JunctionTypeEnum's
@@ -578,17 +578,17 @@ Friend Module UndeclaredConstantsGuessed
     ' First used in OutputParameter.vb.
     Friend Const MODULE_NAME As String = "MODULE_NAME"
 
-    ' First used in Pipe_Form.11.vb.
+    ' First used in Pipe_Form.UnitsSizesAndLossLists.vb.
     Friend Const FPT_Length_Diameter As Integer = 0
     Friend Const FPT_K As Integer = 1
     Friend Const FPT_Loss_Per_100_Length As Integer = 2
 
-    ' First used in PumpSuggestForm.3.vb.
+    ' First used in PumpSuggestForm.SourceDBAndPumpArray.vb.
     Friend Const unitFamilyMASSFLOW As Integer = 5 ' unit family index of mass flow, as in UndeclaredEnums
     Friend Const unitFamilyFLOWCFS As Integer = 4 ' unit family index of volume flow
     Friend Const unitFamilyPSIDIRECT As Integer = 6 ' unit family index of pressure
 
-    ' First used in Pump.10.vb.
+    ' First used in Pump.FillJctTypeMDGrid.vb.
     Friend Const pumptypeVariableSpeed As Integer = 0
     Friend Const ppPumpInterstageBleed As Integer = 1
     Friend Const pumppressuremodeStagnation As Integer = 2
@@ -596,65 +596,65 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const PDFlowrateCalcPeriodicSimple As Integer = 4
     Friend Const PDFlowrateCalcPeriodicDetailed As Integer = 5
 
-    ' First used in OutputControl_Form.12.vb.
+    ' First used in OutputControl_Form.ControlFormatAndSelectButtons.vb.
     Friend Const modeTIME_FIND As Integer = 24 ' unit family index of time
 
-    ' First used in Pump_Form.14.vb.
+    ' First used in Pump_Form.TransientGridAndGraphEvents.vb.
     Friend Const optobjMandatoryNoObjective As Integer = 0
     Friend Const optobjMandatoryObjective As Integer = 1
     Friend Const optobjNonMandatoryObjective As Integer = 2
 
-    ' First used in SolveMod.92.vb.
+    ' First used in SolveMod.AppliedStandards.vb.
     Friend Const CONVERT_FT_TO_IN As Integer = 0
 
-    ' First used in Output_Form.3.vb.
+    ' First used in Output_Form.ExcelExportMenuWording.vb.
     Friend Const PIPE_TYPE As Integer = 0
 
-    ' First used in SolveMod.93.vb.
+    ' First used in SolveMod.SolverTypes.vb.
     Friend Const rptDesignAlerts As Integer = 0
 
-    ' First used in SOLVMOD2.25.vb.
+    ' First used in SOLVMOD2.HeatTransferMarchAndDensity.vb.
     Friend Const zTank_Atm_Press As Integer = 0
 
-    ' First used in Pipe_Cls.16.vb.
+    ' First used in Pipe_Cls.MDSettingsAndDataOrigin.vb.
     Friend Const UninitializedLong As Integer = 0
     Friend Const sizeGeometryHtTransfer As Integer = 1
 
-    ' First used in Pipe_Cls.17.vb.
+    ' First used in Pipe_Cls.ConstraintsAndDesignAlerts.vb.
     Friend Const cSmall As Single = 1.0E-10F ' guess: a small non-zero area
     Friend Const cInlet As Integer = 0
     Friend Const cDischarge As Integer = 1
 
-    ' First used in SOLVMOD2.27.vb.
+    ' First used in SOLVMOD2.ChempakSetupAndOrificeArea.vb.
     Friend Const vlvStandard As Integer = 0
 
-    ' First used in ReliefValve_Form.5.vb.
+    ' First used in ReliefValve_Form.CommandButtons.vb.
     Friend Const CancelError As Integer = 0
 
-    ' First used in Scenario.3.vb.
+    ' First used in Scenario.BuildDBConnectsAndUDTs.vb.
     Friend Const PR_TRUE As Integer = 1 ' guess: the true value beside PR_FALSE = 0
 
-    ' First used in Output_Form.7.vb.
+    ' First used in Output_Form.TreeCopyAndTimeSlider.vb.
     Friend Const vartypeSGReports As Integer = 0
     Friend Const FirstSelCol As Integer = 1
 
-    ' First used in Scenario.6.vb.
+    ' First used in Scenario.LoadScenario.vb.
     Friend Const NumValidationTabs As Integer = 0
-    ' Fluid.FluidType 2 and 3 are the Chempak fluids (Fluid.vb:1265, AS_Fluid_GasUC.5.vb:53), 3 the
+    ' Fluid.FluidType 2 and 3 are the Chempak fluids (Fluid.vb:1265, AS_Fluid_GasUC.FluidListsAndAliases.vb:53), 3 the
     ' mixture (Fluid_Mod.vb:510); the code tests the two only together.
     Friend Const fltLibraryCP_Multi As Integer = 3
     Friend Const fltLibraryCP_Fixed As Integer = 2
     Friend Const Groundtk As Integer = 3
 
-    ' First used in Orifice_Form.6.vb.
+    ' First used in Orifice_Form.LoadOrificeData.vb.
     Friend Const orificeSharpEdged As Integer = 0
     Friend Const orificeRoundEntrance As Integer = 1
     Friend Const orificeSharpEdgedUser As Integer = 2
 
-    ' First used in Pipe_Cls.23.vb.
+    ' First used in Pipe_Cls.IsPipeDefined.vb.
     Friend Const MDI_Mode_ As Integer = 0
 
-    ' First used in Pump.6.vb.
+    ' First used in Pump.TransientTextAndConsistency.vb.
     Friend Const TypeEvent As Integer = 0
     Friend Const TypeEventBetween As Integer = 1
     Friend Const TypeEventJunction As Integer = 2
@@ -671,8 +671,8 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const SpecialConditionRemoved As Integer = 13
     Friend Const SpecialConditionForced As Integer = 14
 
-    ' First used in Pipe_Cls.30.vb. Not guesses: slots of PipeEquivLengthTableQuantities(0 To 7),
-    ' elbows 1 to 3, tee 4, valves 5 to 7 (Pipe_Cls.30.vb, Pipe_Mod.vb).
+    ' First used in Pipe_Cls.SolverValuesAndDesignAlerts.vb. Not guesses: slots of PipeEquivLengthTableQuantities(0 To 7),
+    ' elbows 1 to 3, tee 4, valves 5 to 7 (Pipe_Cls.SolverValuesAndDesignAlerts.vb, Pipe_Mod.vb).
     Friend Const iGATECLOSED As Integer = 7
     Friend Const iELBOW90D1 As Integer = 1
     Friend Const iELBOW45 As Integer = 3
@@ -681,7 +681,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const iGATEOPEN As Integer = 5
     Friend Const iGATEPARTCLSD As Integer = 6
 
-    ' First used in Pipe_Cls.4.vb.
+    ' First used in Pipe_Cls.DesignConditionsAndMST.vb.
     Friend Const ProgramName As String = "ProgramName"
     Friend Const pipelistbase As Integer = 0
 

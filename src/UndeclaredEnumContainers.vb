@@ -5,7 +5,7 @@
 ''' count from 0 in order of first use).
 ''' </summary>
 
-''' <summary>Used in SolveMod.37.vb.</summary>
+''' <summary>Used in SolveMod.JacobianAndJctTypeChecks.vb.</summary>
 Friend NotInheritable Class modCompileInputs
     Private Sub New()
     End Sub
@@ -32,7 +32,7 @@ Friend NotInheritable Class modCompileInputs
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.47.vb.</summary>
+''' <summary>Used in SolveMod.LegPressuresAndModelStatus.vb.</summary>
 Friend NotInheritable Class IOFlowModule
     Private Sub New()
     End Sub
@@ -42,10 +42,10 @@ Friend NotInheritable Class IOFlowModule
     Public Enum JctSolStatusEnum
         jctstatusPressureKnownIn
     End Enum
-    ' Junction ModelStatus values (SolveMod.47.vb): 0 is open (every reset sets it), 1 closed (the same
+    ' Junction ModelStatus values (SolveMod.LegPressuresAndModelStatus.vb): 0 is open (every reset sets it), 1 closed (the same
     ' special condition that closes legs here sets 1 in the selected-objects pass), 2 for special
     ' condition 2 (analog junction there), 11 discarded in a transient ("jctstatus=11",
-    ' ControlValve.4.vb). The two with no stored value are numbered after 11, so they match none.
+    ' ControlValve.EventPropertiesAndLossFactor.vb). The two with no stored value are numbered after 11, so they match none.
     Public Enum Mod_StatEnum
         discardedByConvergeAid = 1
         discardedNotHere = 12
@@ -66,7 +66,7 @@ Friend NotInheritable Class IOFlowModule
     End Enum
     Public Enum ReliefValveTypeEnum
         ' Compared with a relief valve's ValveType, which its window stores as 1 internal, 2 at exit,
-        ' 3 inline exit (ReliefValveTypeConstants; ReliefValve.5.vb:160-165): this program has no
+        ' 3 inline exit (ReliefValveTypeConstants; ReliefValve.FillJctTypeMDGrid.vb:160-165): this program has no
         ' three-position, auto-control or on/off FCV relief valve, so they are numbered past 3 and
         ' match none. A closed relief valve passes no flow by its ValveState (IsKnownFlow,
         ' FindKnownFlowInLeg), not by these cases.
@@ -76,7 +76,7 @@ Friend NotInheritable Class IOFlowModule
     End Enum
 End Class
 
-''' <summary>Used in SizingSummary_Form.4.vb, SolveMod.23.vb.</summary>
+''' <summary>Used in SizingSummary_Form.SizeCostAndMaxCostGroups.vb, SolveMod.SolverLegSetup.vb.</summary>
 Friend NotInheritable Class Junction_Cls
     Private Sub New()
     End Sub
@@ -85,7 +85,7 @@ Friend NotInheritable Class Junction_Cls
         jnctypeControlValve = 9
     End Enum
     Public Enum JunctionTypeEnum
-        ' JctType codes (GlobalDeclarations.JunctionTypeEnum), by the data SolveMod.23.vb reads:
+        ' JctType codes (GlobalDeclarations.JunctionTypeEnum), by the data SolveMod.SolverLegSetup.vb reads:
         ' JFlowKnown, the assigned pressure that always starts a leg, JTank, JValve, JOrifice.
         Flow = 3
         Pressure = 4
@@ -137,7 +137,7 @@ Friend NotInheritable Class pipeEnumData
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.23.vb.</summary>
+''' <summary>Used in SolveMod.SolverLegSetup.vb.</summary>
 Friend NotInheritable Class Valve_Data
     Private Sub New()
     End Sub
@@ -146,19 +146,19 @@ Friend NotInheritable Class Valve_Data
     End Enum
     Public Enum ValveStateEnum
         ' A valve's ValveState, as GlobalDeclarations.ValveStateConstants: 0 open, 1 closed; a flow
-        ' control valve in state 2 passes no flow (SolveMod.46.vb).
+        ' control valve in state 2 passes no flow (SolveMod.JctSpecificData.vb).
         ppState_Closed = 1
         ppState_ForcedOpen = 0
         ppState_ForcedIgnore = 2
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.24.vb.</summary>
+''' <summary>Used in SolveMod.ConfigAndHeatFlowChecks.vb.</summary>
 Friend NotInheritable Class CDI
     Private Sub New()
     End Sub
     Public Enum eJctType
-        Relief = 21 ' reads JReliefValve (SolveMod.24.vb:65): JunctionTypeEnum.RELIEF_VALVE
+        Relief = 21 ' reads JReliefValve (SolveMod.ConfigAndHeatFlowChecks.vb:65): JunctionTypeEnum.RELIEF_VALVE
         Tank = 2
         PressureKnown = 4
         Pump = 17
@@ -173,12 +173,12 @@ Friend NotInheritable Class CDI
     End Enum
 End Class
 
-''' <summary>Used in CurveFit_Form.27.vb, OptionsParamPipeJct_UC.vb, Output_Form.7.vb and 1 more.</summary>
+''' <summary>Used in CurveFit_Form.SolidsAndEditGridMenu.vb, OptionsParamPipeJct_UC.vb, Output_Form.TreeCopyAndTimeSlider.vb and 1 more.</summary>
 Friend NotInheritable Class Enums
     Private Sub New()
     End Sub
     Public Enum UnitsTypeEnum
-        TimeUnits = 24 ' unit family index (Units_Mod.9.vb)
+        TimeUnits = 24 ' unit family index (Units_Mod.UnitArraySetup.vb)
     End Enum
     Public Enum eComplexityLevel
         Full
@@ -207,7 +207,7 @@ Friend NotInheritable Class Enums
     End Enum
 End Class
 
-''' <summary>Used in CheckValve.10.vb.</summary>
+''' <summary>Used in CheckValve.ScenarioDataAndDefaults.vb.</summary>
 Friend NotInheritable Class MFCustomData
     Private Sub New()
     End Sub
@@ -228,7 +228,7 @@ Friend NotInheritable Class MFCustomData
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.92.vb.</summary>
+''' <summary>Used in SolveMod.AppliedStandards.vb.</summary>
 Friend NotInheritable Class JunctionCommon_Mod
     Private Sub New()
     End Sub
@@ -241,7 +241,7 @@ Friend NotInheritable Class JunctionCommon_Mod
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.28.vb.</summary>
+''' <summary>Used in SolveMod.KFactorsAndKnownFlows.vb.</summary>
 Friend NotInheritable Class modSolverData
     Private Sub New()
     End Sub
@@ -258,13 +258,13 @@ Friend NotInheritable Class modSolverData
     End Enum
 End Class
 
-''' <summary>Used in SOLVMOD2.19.vb.</summary>
+''' <summary>Used in SOLVMOD2.KFromCvOrKv.vb.</summary>
 Friend NotInheritable Class ValveComponent
     Private Sub New()
     End Sub
     Public Enum VALVELOSSTYPE
-        COEFFICIENTKV = 7 ' valve LossType 0 Cv, 1 K, 7 Kv (losstypeEnum); the Kv case converts with Kv_To_Cv (SOLVMOD2.19.vb:149, 204-206)
-        COEFFICIENTCV = 5 ' read only in the relief valve's case (SOLVMOD2.19.vb:207), which takes Cv from MaxCv and RawDataSetCv: the valve fills them only for its loss type 5, Cv vs pressure (ReliefValve.11.vb:721-746); its constant Cv 0 takes LossValue (Case Else)
+        COEFFICIENTKV = 7 ' valve LossType 0 Cv, 1 K, 7 Kv (losstypeEnum); the Kv case converts with Kv_To_Cv (SOLVMOD2.KFromCvOrKv.vb:149, 204-206)
+        COEFFICIENTCV = 5 ' read only in the relief valve's case (SOLVMOD2.KFromCvOrKv.vb:207), which takes Cv from MaxCv and RawDataSetCv: the valve fills them only for its loss type 5, Cv vs pressure (ReliefValve.ScenarioDataAndSolverSetup.vb:721-746); its constant Cv 0 takes LossValue (Case Else)
         COEFFICIENTK = 1
     End Enum
     Public Enum ReliefValveValveType
@@ -272,7 +272,7 @@ Friend NotInheritable Class ValveComponent
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.62.vb.</summary>
+''' <summary>Used in SolveMod.ValveStateAndSolutionProgress.vb.</summary>
 Friend NotInheritable Class SolveInfoClass
     Private Sub New()
     End Sub
@@ -287,7 +287,7 @@ Friend NotInheritable Class SolveInfoClass
     End Enum
 End Class
 
-''' <summary>Used in SOLVMOD2.28.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipePropsAndMixingKFactors.vb.</summary>
 Friend NotInheritable Class JunctionRule
     Private Sub New()
     End Sub
@@ -300,7 +300,7 @@ Friend NotInheritable Class JunctionRule
     End Enum
 End Class
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Friend NotInheritable Class FlowAndTransientCommon
     Private Sub New()
     End Sub
@@ -316,7 +316,7 @@ Friend NotInheritable Class FlowAndTransientCommon
     End Enum
 End Class
 
-''' <summary>Used in Optimization_Mod.20.vb.</summary>
+''' <summary>Used in Optimization_Mod.PipeCostsAndOptimizeDiscrete.vb.</summary>
 Friend NotInheritable Class SysCADConsts
     Private Sub New()
     End Sub
@@ -330,7 +330,7 @@ Friend NotInheritable Class SysCADConsts
     End Enum
 End Class
 
-''' <summary>Used in SOLVMOD2.28.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipePropsAndMixingKFactors.vb.</summary>
 Friend NotInheritable Class ASME97SteamAndWater
     Private Sub New()
     End Sub
@@ -346,17 +346,17 @@ Friend NotInheritable Class ASME97SteamAndWater
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.62.vb.</summary>
+''' <summary>Used in SolveMod.ValveStateAndSolutionProgress.vb.</summary>
 Friend NotInheritable Class ConstantsRevMod
     Private Sub New()
     End Sub
     Public Enum pipelegnumEnum
-        pipelegupstream = 1 ' a junction's pipe slots PipeIndex(1), PipeIndex(2) (SolveMod.86.vb:177-181)
+        pipelegupstream = 1 ' a junction's pipe slots PipeIndex(1), PipeIndex(2) (SolveMod.DesignVariableUpdates.vb:177-181)
         pipelegdown = 2
     End Enum
 End Class
 
-''' <summary>Used in Scenario.6.vb.</summary>
+''' <summary>Used in Scenario.LoadScenario.vb.</summary>
 Friend NotInheritable Class Tank_Cls
     Private Sub New()
     End Sub
@@ -368,7 +368,7 @@ Friend NotInheritable Class Tank_Cls
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.23.vb.</summary>
+''' <summary>Used in SolveMod.SolverLegSetup.vb.</summary>
 Friend NotInheritable Class Pump_Data
     Private Sub New()
     End Sub
@@ -378,7 +378,7 @@ Friend NotInheritable Class Pump_Data
     End Enum
 End Class
 
-''' <summary>Used in Pump_Form.11.vb.</summary>
+''' <summary>Used in Pump_Form.TransferPumpData.vb.</summary>
 Friend NotInheritable Class PDImpeller
     Private Sub New()
     End Sub
@@ -388,7 +388,7 @@ Friend NotInheritable Class PDImpeller
     End Enum
 End Class
 
-''' <summary>Used in Optimization_Mod.20.vb.</summary>
+''' <summary>Used in Optimization_Mod.PipeCostsAndOptimizeDiscrete.vb.</summary>
 Friend NotInheritable Class Optimizer
     Private Sub New()
     End Sub
@@ -397,7 +397,7 @@ Friend NotInheritable Class Optimizer
     End Enum
 End Class
 
-''' <summary>Used in DBCreate_Cost_Form.5.vb, ModelDiagnostics_Form.vb.</summary>
+''' <summary>Used in DBCreate_Cost_Form.LoadAndFillTrees.vb, ModelDiagnostics_Form.vb.</summary>
 Friend NotInheritable Class GeometryData
     Private Sub New()
     End Sub
@@ -408,7 +408,7 @@ Friend NotInheritable Class GeometryData
     End Enum
 End Class
 
-''' <summary>Used in ReliefValve.2.vb.</summary>
+''' <summary>Used in ReliefValve.FillJctTypeGrid.vb.</summary>
 Friend NotInheritable Class Bties
     Private Sub New()
     End Sub
@@ -420,7 +420,7 @@ Friend NotInheritable Class Bties
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.23.vb.</summary>
+''' <summary>Used in SolveMod.SolverLegSetup.vb.</summary>
 Friend NotInheritable Class Spray_Objects
     Private Sub New()
     End Sub
@@ -434,7 +434,7 @@ Friend NotInheritable Class Spray_Objects
     End Class
 End Class
 
-''' <summary>Used in SOLVMOD2.28.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipePropsAndMixingKFactors.vb.</summary>
 Friend NotInheritable Class ReliefValveObj
     Private Sub New()
     End Sub
@@ -444,7 +444,7 @@ Friend NotInheritable Class ReliefValveObj
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.61.vb.</summary>
+''' <summary>Used in SolveMod.ForwardFlowAndResultChecks.vb.</summary>
 Friend NotInheritable Class PipeVariables
     Private Sub New()
     End Sub
@@ -453,7 +453,7 @@ Friend NotInheritable Class PipeVariables
     End Enum
 End Class
 
-''' <summary>Used in Pump_Form.14.vb.</summary>
+''' <summary>Used in Pump_Form.TransientGridAndGraphEvents.vb.</summary>
 Friend NotInheritable Class PUD
     Private Sub New()
     End Sub
@@ -463,7 +463,7 @@ Friend NotInheritable Class PUD
     End Enum
 End Class
 
-''' <summary>Used in RENVEVIAGraphFunctions.8.vb.</summary>
+''' <summary>Used in AFTGraphFunctions.MultiPumpCompositeCurve.vb.</summary>
 Friend NotInheritable Class JunctionPump
     Private Sub New()
     End Sub
@@ -473,7 +473,7 @@ Friend NotInheritable Class JunctionPump
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.39.vb.</summary>
+''' <summary>Used in SolveMod.FluidOutputVars.vb.</summary>
 Friend NotInheritable Class JunctionOps
     Private Sub New()
     End Sub
@@ -483,7 +483,7 @@ Friend NotInheritable Class JunctionOps
     End Enum
 End Class
 
-''' <summary>Used in Pipe.frm.vb, SolveMod.9.vb.</summary>
+''' <summary>Used in Pipe.frm.vb, SolveMod.GeneralCostInfo.vb.</summary>
 Friend NotInheritable Class Database
     Private Sub New()
     End Sub
@@ -493,7 +493,7 @@ Friend NotInheritable Class Database
     End Enum
 End Class
 
-''' <summary>Used in SolveMod.18.vb.</summary>
+''' <summary>Used in SolveMod.JctDesignAlerts.vb.</summary>
 Friend NotInheritable Class CompDispUnits
     Private Sub New()
     End Sub
@@ -512,7 +512,7 @@ Friend NotInheritable Class zNFPAAccessMode
     End Enum
 End Class
 
-''' <summary>Used in GraphData_Form.15.vb.</summary>
+''' <summary>Used in GraphData_Form.ControlValveDataAndGraphTypes.vb.</summary>
 Friend NotInheritable Class structJunction
     Private Sub New()
     End Sub
@@ -521,7 +521,7 @@ Friend NotInheritable Class structJunction
     End Enum
 End Class
 
-''' <summary>Used in GraphData_Form.15.vb.</summary>
+''' <summary>Used in GraphData_Form.ControlValveDataAndGraphTypes.vb.</summary>
 Friend NotInheritable Class structControlValve
     Private Sub New()
     End Sub
@@ -530,7 +530,7 @@ Friend NotInheritable Class structControlValve
     End Enum
 End Class
 
-''' <summary>Used in Optimization_Mod.29.vb.</summary>
+''' <summary>Used in Optimization_Mod.WorkspaceSizingAssignments.vb.</summary>
 Friend NotInheritable Class modEnum
     Private Sub New()
     End Sub
@@ -539,7 +539,7 @@ Friend NotInheritable Class modEnum
     End Enum
 End Class
 
-''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
+''' <summary>Used in Workspace_Layers_PipeJunction_UC.SettingsLoadSave.vb.</summary>
 Friend NotInheritable Class UnitType_Cls
     Private Sub New()
     End Sub
@@ -548,7 +548,7 @@ Friend NotInheritable Class UnitType_Cls
     End Enum
 End Class
 
-''' <summary>Used in SOLVMOD2.19.vb.</summary>
+''' <summary>Used in SOLVMOD2.KFromCvOrKv.vb.</summary>
 Friend NotInheritable Class SystemControlClass
     Private Sub New()
     End Sub
@@ -557,7 +557,7 @@ Friend NotInheritable Class SystemControlClass
     End Enum
 End Class
 
-''' <summary>Used in SOLVMOD2.28.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipePropsAndMixingKFactors.vb.</summary>
 Friend NotInheritable Class SprayObject
     Private Sub New()
     End Sub
@@ -566,7 +566,7 @@ Friend NotInheritable Class SprayObject
     End Enum
 End Class
 
-''' <summary>Used in SOLVMOD2.36.vb.</summary>
+''' <summary>Used in SOLVMOD2.ExpansibilityAndDataTypes.vb.</summary>
 Friend NotInheritable Class JunctionVenturi
     Private Sub New()
     End Sub
@@ -575,7 +575,7 @@ Friend NotInheritable Class JunctionVenturi
     End Enum
 End Class
 
-''' <summary>Used in SOLVMOD2.36.vb.</summary>
+''' <summary>Used in SOLVMOD2.ExpansibilityAndDataTypes.vb.</summary>
 Friend NotInheritable Class JunctionOrifice
     Private Sub New()
     End Sub
@@ -584,7 +584,7 @@ Friend NotInheritable Class JunctionOrifice
     End Enum
 End Class
 
-''' <summary>Used in SOLVMOD2.17.vb.</summary>
+''' <summary>Used in SOLVMOD2.KnownPressureTempProps.vb.</summary>
 Friend NotInheritable Class GeneralSolverDefinitions
     Private Sub New()
     End Sub
@@ -598,11 +598,11 @@ Friend NotInheritable Class EngUnits
     Private Sub New()
     End Sub
     Public Enum UnitType
-        cTimeUnits = 24 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
+        cTimeUnits = 24 ' unit family index (Units_Mod.UnitArraySetup.vb: 24 Time, 17 Convection Coefficient)
     End Enum
 End Class
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Friend NotInheritable Class DesignAlertConstants
     Private Sub New()
     End Sub
@@ -611,16 +611,16 @@ Friend NotInheritable Class DesignAlertConstants
     End Enum
 End Class
 
-''' <summary>Used in JunctionCommon.13.vb.</summary>
+''' <summary>Used in JunctionCommon.JctLabelAndImage.vb.</summary>
 Friend NotInheritable Class DXApplication
     Private Sub New()
     End Sub
     Public Enum UseMethod
-        USESYMBOLS = -1 ' UseFlowSymbols is True (-1) by default (ComponentData.11.vb:289, UserOptions_Form.7.vb:726)
+        USESYMBOLS = -1 ' UseFlowSymbols is True (-1) by default (ComponentData.SystemAndWorkspaceDefaults.vb:289, UserOptions_Form.LoadFileOptionsAndDefaults.vb:726)
     End Enum
 End Class
 
-''' <summary>Used in TeeWye_Form.4.vb.</summary>
+''' <summary>Used in TeeWye_Form.ArrangementDiagramAndCopy.vb.</summary>
 Friend NotInheritable Class CustomDataRecord
     Private Sub New()
     End Sub
@@ -629,7 +629,7 @@ Friend NotInheritable Class CustomDataRecord
     End Enum
 End Class
 
-''' <summary>Used in ComponentData.11.vb.</summary>
+''' <summary>Used in ComponentData.SystemAndWorkspaceDefaults.vb.</summary>
 Friend NotInheritable Class CompressibleFlow
     Private Sub New()
     End Sub
@@ -638,7 +638,7 @@ Friend NotInheritable Class CompressibleFlow
     End Enum
 End Class
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Friend NotInheritable Class Componentinfo
     Private Sub New()
     End Sub
@@ -647,7 +647,7 @@ Friend NotInheritable Class Componentinfo
     End Enum
 End Class
 
-''' <summary>Used in Pump_Form.11.vb.</summary>
+''' <summary>Used in Pump_Form.TransferPumpData.vb.</summary>
 Friend NotInheritable Class CommonClass
     Private Sub New()
     End Sub
@@ -656,7 +656,7 @@ Friend NotInheritable Class CommonClass
     End Enum
 End Class
 
-''' <summary>Used in CheckValve.2.vb.</summary>
+''' <summary>Used in CheckValve.SolverSetupAndGridCopy.vb.</summary>
 Friend NotInheritable Class BaseJctDetails
     Private Sub New()
     End Sub

@@ -4,7 +4,7 @@
 ''' numbered from 0 in the order they first appear in the code (a guess, marked per enum).
 ''' </summary>
 
-''' <summary>Output parameter groups named by GetOutputGroupName (Output_Mod.3.vb). Numbers: guess, in order of use.</summary>
+''' <summary>Output parameter groups named by GetOutputGroupName (Output_Mod.SystemInfoAndOutputLayout.vb). Numbers: guess, in order of use.</summary>
 Friend Enum OutputGroupEnum
     Pressure
     Flow
@@ -20,7 +20,7 @@ Friend Enum OutputGroupEnum
     Other
 End Enum
 
-''' <summary>Junction output variables graphed in RENVEVIAGraphFunctions.6.vb. Numbers: guess, in order of use.</summary>
+''' <summary>Junction output variables graphed in AFTGraphFunctions.SinglePumpSystemCurve.vb. Numbers: guess, in order of use.</summary>
 Friend Enum JctOutput
     Flow
     Flow_M
@@ -30,7 +30,7 @@ Friend Enum JctOutput
     GradeIn
 End Enum
 
-''' <summary>Gas flow solution method (SOLVMOD2.21.vb). The lumped methods of SolutionData.SolutionMethod: 6 adiabatic, 7 isothermal.</summary>
+''' <summary>Gas flow solution method (SOLVMOD2.LegCalcKnownDP.vb). The lumped methods of SolutionData.SolutionMethod: 6 adiabatic, 7 isothermal.</summary>
 Friend Enum FlowSolutionMethodEnum
     ADIABATIC = 6
     ISOTHERMAL = 7
@@ -69,7 +69,7 @@ Friend Enum ValveTypeSetting
     Cpdv
 End Enum
 
-''' <summary>How a pipe is shown in output (Pipe_Cls.15.vb). ShowInOutput: -1 shown, 0 not shown (Pipe_Cls.11.vb:523-527).</summary>
+''' <summary>How a pipe is shown in output (Pipe_Cls.MDParameterValue.vb). ShowInOutput: -1 shown, 0 not shown (Pipe_Cls.FillMDGrid.vb:523-527).</summary>
 Friend Enum PipeOutput
     DefineForMLE = 1 ' Guessed: no such value is stored
     ShowPipeInOutput = -1
@@ -77,7 +77,7 @@ Friend Enum PipeOutput
     HidePipeInOutput = 0
 End Enum
 
-''' <summary>Pipe label texts that can be shown on the workspace (Pipe_Cls.25.vb). Numbers: guess, in order of use.</summary>
+''' <summary>Pipe label texts that can be shown on the workspace (Pipe_Cls.FillPopUp.vb). Numbers: guess, in order of use.</summary>
 Friend Enum LabelData
     Number
     Name
@@ -98,7 +98,7 @@ Friend Enum AllScenarios
     All = -1 ' ShowInAllScenarios -1 shows "All" (AnnotationMgr_Form.vb:170, 419)
 End Enum
 
-''' <summary>Pipe link state (Optimization_Mod.17.vb).</summary>
+''' <summary>Pipe link state (Optimization_Mod.SetupConstraintsAndLists.vb).</summary>
 Friend Enum PN
     pnLinked = -1 ' LinkData: > 0 the pipe it links to, -1 a link group's own pipe (DuplicateSpecial_Form.vb:303, Workspace_Mod.vb:535)
 End Enum
@@ -130,13 +130,13 @@ Friend Enum HeatTypeConstants
     Enthalpy = 1
 End Enum
 
-''' <summary>Kind of object a workspace layer row holds: objtypesEnum's 2 pipe, 1 junction (ScenarioManager.5.vb:138-186).</summary>
+''' <summary>Kind of object a workspace layer row holds: objtypesEnum's 2 pipe, 1 junction (ScenarioManager.LayersAndRecursiveWrites.vb:138-186).</summary>
 Friend Enum LayerObjectTypeOptions
     Pipe = 2
     Junction = 1
 End Enum
 
-''' <summary>Pump category (Pump.6.vb). Number: guess.</summary>
+''' <summary>Pump category (Pump.TransientTextAndConsistency.vb). Number: guess.</summary>
 Friend Enum PumpCategories
     PositiveDisplacement = 1
 End Enum

@@ -7,7 +7,7 @@
 ''' they first appear in the code.
 ''' </summary>
 
-''' <summary>Used in ExcelExportManager_Form.7.vb, ModelDiagnostics_Form.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.SourceTypeLists.vb, ModelDiagnostics_Form.vb.</summary>
 Public Enum AppNumEnum
     appNumNewBatchTank
     Automatic_Sizing
@@ -16,10 +16,10 @@ Public Enum AppNumEnum
     Transient_Solver
 End Enum
 
-''' <summary>Used in Pump.10.vb, SOLVMOD2.2.vb.</summary>
+''' <summary>Used in Pump.FillJctTypeMDGrid.vb, SOLVMOD2.CompressibilityAndTemperature.vb.</summary>
 Public Enum PumpParams
-    ' The pump's model-data codes (jctpumplistItems, Pump.24.vb; the list Pump.13.vb passes), as the Model Data
-    ' grid's fill (Pump.10.vb) takes them in that order: 102 type ... 129 nominal NPSH, 140 number of pumps ...
+    ' The pump's model-data codes (jctpumplistItems, Pump.PumpListItems.vb; the list Pump.MDParamSelection.vb passes), as the Model Data
+    ' grid's fill (Pump.FillJctTypeMDGrid.vb) takes them in that order: 102 type ... 129 nominal NPSH, 140 number of pumps ...
     ' 172, 173 POR source, 176 AOR limits, 182 minimum speed ... 190 PD flow rate type, 197 reference inlet
     ' conditions, 208 PD cylinders; names with no code of their own are Guessed, numbered past 209.
     ppPumpType = 102
@@ -156,14 +156,14 @@ Public Enum PumpParams
     ppDischargeValve_OpeningAngle = 275 ' Guessed
     ppDischargeValve_ClosingAngle = 276 ' Guessed
     ppPD_CylindersAreDoubleActing = 208
-    pump_FlowBoost = 134 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
-    pump_AdditionalFlowBoostControl = 135 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
-    pump_PqData = 136 ' Guessed: pump types/controls no code shows (SOLVMOD2.2.vb:652-668)
+    pump_FlowBoost = 134 ' Guessed: pump types/controls no code shows (SOLVMOD2.CompressibilityAndTemperature.vb:652-668)
+    pump_AdditionalFlowBoostControl = 135 ' Guessed: pump types/controls no code shows (SOLVMOD2.CompressibilityAndTemperature.vb:652-668)
+    pump_PqData = 136 ' Guessed: pump types/controls no code shows (SOLVMOD2.CompressibilityAndTemperature.vb:652-668)
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eModelDataIDs
-    [Type] = 102 ' the pump's model-data codes (Pump.24.vb jctpumplistItems; the list Pump.13.vb:20-65 passes): the cases run in that order, Type 102 (pump type) to NominalNPSH 129
+    [Type] = 102 ' the pump's model-data codes (Pump.PumpListItems.vb jctpumplistItems; the list Pump.MDParamSelection.vb:20-65 passes): the cases run in that order, Type 102 (pump type) to NominalNPSH 129
     CurrentConfig
     ConfigName
     DesignFlowHead
@@ -291,9 +291,9 @@ Public Enum eModelDataIDs
     TransientPumpSystemProperties = 208 ' jctpumplistPDRecipCompressorSettings
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum Model_Data_ID
-    ' The pipe model-data codes, as MDParameterNames (the Model Data grid's codes, Pipe_Cls.11.vb and .13.vb,
+    ' The pipe model-data codes, as MDParameterNames (the Model Data grid's codes, Pipe_Cls.FillMDGrid.vb and Pipe_Cls.LoadMDHeader.vb,
     ' matched case by case); members whose case sets nothing have no code there (guesses, marked).
     cmdMDTagIsInCurrentScenario = -1 ' the pipe list's pseudo-entry -1, "_Exists in Scenario" (GetMDParamDictionary)
     cmdMDTagIsCBADDEDINCurrentScenario ' no code shows it: a guess
@@ -417,7 +417,7 @@ Public Enum Model_Data_ID
     cmdMDPipeScaleID
 End Enum
 
-''' <summary>Used in CurveFit_Form.28.vb.</summary>
+''' <summary>Used in CurveFit_Form.FluidGridSetup.vb.</summary>
 Public Enum ePropID
     ' Fluid.IndependentVariableType codes (variablepropertyCode), by the columns each case lists
     ' against Fluid.InterpolatedColumn: 0 temperature and 1 solids (Newtonian), 2 solids with
@@ -451,12 +451,12 @@ Public Enum ConstraintMaxMin
     drMin
 End Enum
 
-''' <summary>Used in Directed_Graph.vb, SOLVMOD2.10.vb, SOLVMOD2.28.vb and 2 more.</summary>
+''' <summary>Used in Directed_Graph.vb, SOLVMOD2.CompressorCalcs.vb, SOLVMOD2.PipePropsAndMixingKFactors.vb and 2 more.</summary>
 Public Enum PipeEndEnum
     ' A pipe's two ends, as CommonConstants.PipeEndEnum (PipeEndJ 1, PipeEndK 2): JctIndexAtPipeEnd
-    ' reads 1 as the upstream and 2 as the downstream end (Pipe_Cls.2.vb:223), the end outputs are
+    ' reads 1 as the upstream and 2 as the downstream end (Pipe_Cls.CostLinkAndSegmentProperties.vb:223), the end outputs are
     ' indexed 1 (inlet) and 2 (outlet), and a junction's PipeIndex(1) and (2) are its inlet and
-    ' outlet pipes (SOLVMOD2.10.vb:207-215).
+    ' outlet pipes (SOLVMOD2.CompressorCalcs.vb:207-215).
     PipeEndK = 2
     PipeEndJ = 1
     UpstreamEnd = 1
@@ -465,25 +465,25 @@ Public Enum PipeEndEnum
     ToNode = 2
     PipeInput = 1
     PipeOutput = 2
-    ' Guessed: MaxMinPipePress ranges (SOLVMOD2.28.vb:229-233); which range each means is not shown.
+    ' Guessed: MaxMinPipePress ranges (SOLVMOD2.PipePropsAndMixingKFactors.vb:229-233); which range each means is not shown.
     pipeEndTmin = 4
     pipeEndTout = 5
     pipeEndPmin = 6
     pipeEndPout = 7
 End Enum
 
-''' <summary>Used in HeatExchanger.11.vb, Pump.21.vb.</summary>
+''' <summary>Used in HeatExchanger.JctPropertiesOK.vb, Pump.TransientSetupAndHeadRise.vb.</summary>
 Public Enum ReturnCodeEnum
     rcFalse
-    ' A property's defined status, as the property list reads it (JunctionCommon.12.vb: 0 undefined,
-    ' 1 defined) and Pump.19.vb writes it.
+    ' A property's defined status, as the property list reads it (JunctionCommon.FillPopUpAndIsDefined.vb: 0 undefined,
+    ' 1 defined) and Pump.JctPropertiesOK.vb writes it.
     PropDefNotOK = 0
     PropDefOK = 1
 End Enum
 
 ''' <summary>Used in DesignRequirementMgr.vb.</summary>
 Public Enum UnitEnum
-    ' A design requirement's unit family (shown with GetCustomDisplayUnit, SizingDesignRequirements_UC.8.vb:419):
+    ' A design requirement's unit family (shown with GetCustomDisplayUnit, SizingDesignRequirements_UC.EditorAndNewDR.vb:419):
     ' the family constants of the same names (GlobalDeclarations.vb:774-818).
     drICVCONST = 31
     drPCT = 22
@@ -498,9 +498,9 @@ Public Enum UnitEnum
     drIEnthalpy = 21
 End Enum
 
-''' <summary>Used in SOLVMOD2.26.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressorDP.vb.</summary>
 Public Enum enumJunctionType
-    ' Compared with JctType (SOLVMOD2.26.vb:72-80, 131-165): JunctionTypeEnum's numbers, each case reading
+    ' Compared with JctType (SOLVMOD2.CompressorDP.vb:72-80, 131-165): JunctionTypeEnum's numbers, each case reading
     ' its junction's own data (.JTank, .JFlowKnown, .JPresKnown, .JBranch; ReliefValveType for the relief valve).
     JctType_Tank = 2
     JctType_FlowKnown = 3
@@ -514,7 +514,7 @@ Public Enum enumJunctionType
     JctType_PressureSafetyValve = 21
 End Enum
 
-''' <summary>Used in Optimization_Mod.8.vb.</summary>
+''' <summary>Used in Optimization_Mod.DisplayCostReport.vb.</summary>
 Public Enum OutputParamsEnum
     param_COST_MATERIAL
     param_COST_INSTALLATION
@@ -531,7 +531,7 @@ Public Enum OutputParamsEnum
     param_COST_TOTAL_CAPITAL
 End Enum
 
-''' <summary>Used in Pipe_Cls.25.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillPopUp.vb.</summary>
 Public Enum PopUpListConstants
     popupNodeName
     popupShowOnFS
@@ -600,7 +600,7 @@ Public Enum FluidCurveType
     modifiedLogFunctionType = -7
 End Enum
 
-''' <summary>Used in AS_ParametricStudyUC.4.vb, AnalysisSetup/PulsationData.vb, AssignedPressure_Form.3.vb and 28 more.</summary>
+''' <summary>Used in AS_ParametricStudyUC.ParameterEditors.vb, AnalysisSetup/PulsationData.vb, AssignedPressure_Form.TransientTransferAndFormEvents.vb and 28 more.</summary>
 Public Enum JunctionType
     InlineValve = 0 ' compared with JctType: JunctionTypeEnum numbers, chosen by the junction data the code then reads (BOUNDARY reads JBranch, PRValve JReliefValve...); 0 (None) = no such junction type here
     Tank = 2
@@ -652,17 +652,17 @@ Public Enum JunctionType
     OpenEndPipe = 0
 End Enum
 
-''' <summary>Used in Pipe_Cls.5.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillEditGrid.vb.</summary>
 Public Enum HTResistanceEnum
-    HTR_WALL = 3 ' the pipe's resistance rows: 1 inner convection, 2 wall, 3-5 insulation layers, 6 outer convection (Pipe_Cls.11.vb:611-687); this one reads an insulation row's fields, 'the 3rd resistance' (Pipe_Cls.5.vb:233)
+    HTR_WALL = 3 ' the pipe's resistance rows: 1 inner convection, 2 wall, 3-5 insulation layers, 6 outer convection (Pipe_Cls.FillMDGrid.vb:611-687); this one reads an insulation row's fields, 'the 3rd resistance' (Pipe_Cls.FillEditGrid.vb:233)
     HTR_SOIL = 1 ' Guessed
-    HTR_EXTERN = 6 ' the outer convection row (Pipe_Cls.11.vb:683-687)
+    HTR_EXTERN = 6 ' the outer convection row (Pipe_Cls.FillMDGrid.vb:683-687)
 End Enum
 
-''' <summary>Used in Pipe_Cls.10.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDSelectionAndInsulation.vb.</summary>
 Public Enum MDParameterNames
     ' The pipe model-data codes (mvarMDParameters): the Model Data grid's column titles and values
-    ' (Pipe_Cls.13.vb, Pipe_Cls.11.vb), SetMDDefaults and ConvertI4MDParam; Model_Data_ID holds the same codes.
+    ' (Pipe_Cls.LoadMDHeader.vb, Pipe_Cls.FillMDGrid.vb), SetMDDefaults and ConvertI4MDParam; Model_Data_ID holds the same codes.
     PipeName = 1
     Defined = 10
     ZeroLengthConnectorFlag = 150
@@ -722,7 +722,7 @@ Public Enum MDParameterNames
     ServiceEndTime = 102
 End Enum
 
-''' <summary>Used in Junction_Mod.2.vb.</summary>
+''' <summary>Used in Junction_Mod.CostInfoAndEventText.vb.</summary>
 Public Enum optEventTypeEnum
     optEventTypeTimeAbs
     optEventTypeTimeDiff
@@ -757,10 +757,10 @@ Public Enum optEventTypeEnum
     optEventTypeGreekVariable
 End Enum
 
-''' <summary>Used in Pump.12.vb.</summary>
+''' <summary>Used in Pump.JctTypeMDHeader.vb.</summary>
 Public Enum PumpParamNumber
-    ' The pump's model-data codes (jctpumplistItems, Pump.24.vb), each by the column header its case writes
-    ' (Pump.12.vb) and the list's own name for the code (Pump.13.vb: 102 Comp./Fan Type, 184 Pump Category, ...).
+    ' The pump's model-data codes (jctpumplistItems, Pump.PumpListItems.vb), each by the column header its case writes
+    ' (Pump.JctTypeMDHeader.vb) and the list's own name for the code (Pump.MDParamSelection.vb: 102 Comp./Fan Type, 184 Pump Category, ...).
     FanCompType = 102
     PumpPDCompCategory = 184
     PumpPDCompBleed = 185
@@ -821,7 +821,7 @@ Public Enum PumpParamNumber
     PumpDynamicViscosityAllowableOpRange = 176
 End Enum
 
-''' <summary>Used in Pipe_Cls.6.vb.</summary>
+''' <summary>Used in Pipe_Cls.CopyDataFromGrid.vb.</summary>
 Public Enum geGridComboActionOptionsEnum
     gecReplaceOnly = 0 ' indexes of CommonStrings.GetGEPipeGridComboListText (compared with GetGEPipeGridComboListEnum); gecInactivate = 5 Data Application (sets Applied)
     gecAddExisting = 2
@@ -842,7 +842,7 @@ Public Enum ConstraintLocation
     drPipeOverall
 End Enum
 
-''' <summary>Used in Pipe_Cls.17.vb, Valve_Form.11.vb.</summary>
+''' <summary>Used in Pipe_Cls.ConstraintsAndDesignAlerts.vb, Valve_Form.LoadValveData.vb.</summary>
 Public Enum ParameterEnum
     pTime
     pDesignAlertID
@@ -853,7 +853,7 @@ Public Enum ParameterEnum
     parWFADTemperatureStag
     parWFADArrowVolumetricFlowGPM
     ' A design alert's Parameter is a pipe output parameter number; the Design Alert Manager offers
-    ' velocity as 7 (DesignAlertMgr_Form.3.vb; Velocity Average, AFTAPIParameters.6.vb).
+    ' velocity as 7 (DesignAlertMgr_Form.AlertObjectSelection.vb; Velocity Average, AFTAPIParameters.PipeOutputMappings.vb).
     parVelocity = 7
     parTSaturation
     parTSuperheat
@@ -862,7 +862,7 @@ Public Enum ParameterEnum
     parPipeVmVsm
 End Enum
 
-''' <summary>Used in Junction_Mod.9.vb.</summary>
+''' <summary>Used in Junction_Mod.EquationImageAndFinalXfer.vb.</summary>
 Public Enum DependentPropertyEnums
     cnvgdpStep_Head
     cnvgdpPressureDiff
@@ -875,7 +875,7 @@ Public Enum DependentPropertyEnums
     cnvgdpPossPR
 End Enum
 
-''' <summary>Used in ComponentData.2.vb.</summary>
+''' <summary>Used in ComponentData.ToolboxPrefDefaults.vb.</summary>
 Public Enum JunType
     GenComp = 20
     AreaChange = 5
@@ -908,7 +908,7 @@ Public Enum JunType
     Turbine = 29
 End Enum
 
-''' <summary>Used in Output_Mod.5.vb, SelectSpecial_Form.vb.</summary>
+''' <summary>Used in Output_Mod.OutputParameterLists.vb, SelectSpecial_Form.vb.</summary>
 Public Enum PipeOutputParamID
     Volume = 191 ' Guessed: no code shows these (they were 0-48, the pipe table's flow, velocity and pressure numbers); past its 1-190, and SegLength (194) a slot no parameter fills
     IncompVolume
@@ -981,13 +981,13 @@ Public Enum zJunctionType
     typeWeir = 28
 End Enum
 
-''' <summary>Used in SolveMod.11.vb.</summary>
+''' <summary>Used in SolveMod.ValveSumOutputVars.vb.</summary>
 Public Enum FunctionalLocationEnum
-    GlobeLoss_K = 1 ' valve LossType: 0 Cv, 1 K, 7 Kv (losstypeEnum; SolveMod.86.vb:176-199)
+    GlobeLoss_K = 1 ' valve LossType: 0 Cv, 1 K, 7 Kv (losstypeEnum; SolveMod.DesignVariableUpdates.vb:176-199)
     ManufData_Kv = 7
 End Enum
 
-''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+''' <summary>Used in GlobalEdit_Pipe_Form.GridChangeEdit.vb.</summary>
 Public Enum geHT_Layer_Type
     Fluid_Internal
     Pipe_Wall
@@ -997,7 +997,7 @@ Public Enum geHT_Layer_Type
     External_Surface
 End Enum
 
-''' <summary>Used in ChangeUnits_Form.vb, CheckValve.8.vb, CheckValveForceBalance_Form.3.vb and 5 more.</summary>
+''' <summary>Used in ChangeUnits_Form.vb, CheckValve.InitializeAndBuildJctType.vb, CheckValveForceBalance_Form.ValveModelAndHoverEvents.vb and 5 more.</summary>
 Public Enum UnitFamilyEnum
     LengthData = 0
     PressureUnitType = 6
@@ -1032,13 +1032,13 @@ Public Enum FileTypeEnum
     FileTypeChempak = 99 ' BuildFilePath RootPathType 99 = use PathObj(PathType)
 End Enum
 
-''' <summary>Used in Pipe_Cls.6.vb.</summary>
+''' <summary>Used in Pipe_Cls.CopyDataFromGrid.vb.</summary>
 Public Enum htResVarUsageEnum
     htResVarSource
     htResVarDefined
 End Enum
 
-''' <summary>Used in DBCreate_Cost_Form.3.VB, Dialog_Mod.vb, JunctionCommon.4.vb and 2 more.</summary>
+''' <summary>Used in DBCreate_Cost_Form.ComboEditsAndScaleTables.vb, Dialog_Mod.vb, JunctionCommon.InitialSolverData.vb and 2 more.</summary>
 Public Enum UnitsType
     TIME = 24
     unitsPressPSI = 100
@@ -1054,7 +1054,7 @@ Public Enum UnitsType
     unitsVolume = 2
 End Enum
 
-''' <summary>Used in CurveFit_Form.28.vb, Pipe_Mod.vb.</summary>
+''' <summary>Used in CurveFit_Form.FluidGridSetup.vb, Pipe_Mod.vb.</summary>
 Public Enum UnitFamiliesEnum
     unitfamVelocity_ftps = 3
     unitfamMassRate_lbs = 5
@@ -1126,7 +1126,7 @@ Public Enum eventparamEnum
     eventparamCalculateStartFlowrate
 End Enum
 
-''' <summary>Used in OutputControl_Form.10.vb.</summary>
+''' <summary>Used in OutputControl_Form.FormLoadAndOptionBoxes.vb.</summary>
 Public Enum OutputTypeParamEnum
     OTP_Pipe = 2 ' = ComponentData.objtypesEnum: the tab key's number is read back by GetOutputType as objtypesEnum
     OTP_Jct = 1
@@ -1147,17 +1147,17 @@ Public Enum OutputTypeParamEnum
     OTP_OpitmizationSummary = 12
 End Enum
 
-''' <summary>Used in SolveMod.11.vb.</summary>
+''' <summary>Used in SolveMod.ValveSumOutputVars.vb.</summary>
 Public Enum PFDBasicCompVar
-    ' GetValveSumOutputVars' OutType: the valve summary codes, valvesumOutputEnum's (SolveMod.62.vb:89 passes 4 for
-    ' the drop in psid), each by what its case returns (SolveMod.11.vb:97-1854): 3 mass flow, 4 drop, 6/17 inlet/outlet
+    ' GetValveSumOutputVars' OutType: the valve summary codes, valvesumOutputEnum's (SolveMod.ValveStateAndSolutionProgress.vb:89 passes 4 for
+    ' the drop in psid), each by what its case returns (SolveMod.ValveSumOutputVars.vb:97-1854): 3 mass flow, 4 drop, 6/17 inlet/outlet
     ' pressure, 7 Cv, 8 K, 9 % open, 10 area, 13/14 orifice area/diameter, 15/16 cumulative volume/mass, 18 static
     ' drop, 19 FP, 20 FR, 21 Rev, 22 Cv estimated, 23/24 Kv (estimated), 25 xT, 27 Y, 28 FkXt, 29 x, 30 x choked, 31 xTP.
     outValveSumDin_MassFlow = 3
     outValveSumDP = 4
     outValveSumDin_PressureIn = 6
     outValveSumPress_In = 17
-    outJctPress_In = 1 ' junction output codes passed to GetJctIndexOrValueFromOutFile (SolveMod.11.vb:352-354): OUT_JCT_P_IN 1, OUT_JCT_P_OUT 2
+    outJctPress_In = 1 ' junction output codes passed to GetJctIndexOrValueFromOutFile (SolveMod.ValveSumOutputVars.vb:352-354): OUT_JCT_P_IN 1, OUT_JCT_P_OUT 2
     outJctPress_Out = 2
     outValveSumCV = 7
     outValveSumK = 8
@@ -1183,7 +1183,7 @@ Public Enum PFDBasicCompVar
     outValveSumXtpSolv = 31
 End Enum
 
-''' <summary>Used in Valve.5.vb.</summary>
+''' <summary>Used in Valve.ParseJctTypeData.vb.</summary>
 Public Enum JunctionMD
     ValveExitTemperatureMode
     ValveExitMode
@@ -1220,7 +1220,7 @@ Public Enum JunctionMD
     AddLossIDCostDatabase
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.15.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.RowCountsAndOptions.vb.</summary>
 Public Enum EXPORT_TYPES
     PIPE_OUTPUT
     JUNCTION_OUTPUT
@@ -1246,7 +1246,7 @@ Public Enum EXPORT_TYPES
     TRANSIENT_TANK_SUMMARY
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eUnitFamilyID
     Fraction = 22
     Energy = 100
@@ -1262,16 +1262,16 @@ Public Enum eUnitFamilyID
     Volume = 2
 End Enum
 
-''' <summary>Used in SOLVMOD2.33.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipeAxialPointGrid.vb.</summary>
 Public Enum eStnType
     UPSTREAM
     DOWNSTREAM
 End Enum
 
-''' <summary>Used in ReliefValve.7.vb.</summary>
+''' <summary>Used in ReliefValve.MDHeader.vb.</summary>
 Public Enum ParametricDataParameters
-    ' The relief valve's model-data codes (jctreliefvalvelistItems, ReliefValve.12.vb:3-40), each by the column
-    ' header its case writes (ReliefValve.7.vb) and the list's name for the code (ReliefValve.8.vb:53-75); the CdA
+    ' The relief valve's model-data codes (jctreliefvalvelistItems, ReliefValve.RateAndDataConsistency.vb:3-40), each by the column
+    ' header its case writes (ReliefValve.MDHeader.vb) and the list's name for the code (ReliefValve.ParseJctTypeData.vb:53-75); the CdA
     ' data source column takes the effective orifice area's 132.
     JctTypeParam = 106
     OpeningTypeParam = 123
@@ -1307,7 +1307,7 @@ Public Enum ParametricDataParameters
     LiquidFDGasTempParam = 137
 End Enum
 
-''' <summary>Used in CurveFit_Form.5.vb.</summary>
+''' <summary>Used in CurveFit_Form.ParameterTypesAndUnits.vb.</summary>
 Public Enum UnitTypesEnum
     ' Unit families (LoadUnitsInCombo, GetRENVEVIAInternalUnit): the family constants of the same
     ' names (GlobalDeclarations.vb:774-818); efficiency and ratios are percent (22), head a length (0).
@@ -1329,14 +1329,14 @@ Public Enum UnitTypesEnum
     Absolute_or_Kinematic_Viscosity_RENVEVIA = 19
     SpecificHeat_RENVEVIA = 16
     ThermalConductivity_RENVEVIA = 15
-    Stress_RENVEVIA = 12 ' as a bulk modulus is shown (Pipe_Cls.11.vb:311)
+    Stress_RENVEVIA = 12 ' as a bulk modulus is shown (Pipe_Cls.FillMDGrid.vb:311)
     ShearRate_RENVEVIA = 39
     Acceleration_RENVEVIA = 41
 End Enum
 
 ''' <summary>Used in AnalysisSetup/ForcesData.vb.</summary>
 ''' <remarks>
-''' Slots of DOTCtrlData, filled 1 to 29 in Optimization_Mod.31.vb (slot 0 unused). Evidence: the
+''' Slots of DOTCtrlData, filled 1 to 29 in Optimization_Mod.OptInfoAndDependentJcts.vb (slot 0 unused). Evidence: the
 ''' first four reals checked >= 0 are the four ParamIsReal tolerance slots 5-8 in order; the counts
 ''' checked > 0 are the ParamIsInteger iteration slots 1-4 (1 "Maximum Iterations", 3 "Maximum
 ''' Sub-Problem Iterations") and the integer counts 13, 14; BetaInitial = 1 is the Beta goal seek
@@ -1365,15 +1365,15 @@ Public Enum DOTindex
     ScaledDerivatives = 20
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.ModifyGridClick.vb.</summary>
 Public Enum dbGRDModifyDurEndCols
-    colDurStart = 9 ' pipes-tab columns 7 Full, 8 Partial, 9 Start, 10 End (SizingCostDatabase_UC.4.vb)
+    colDurStart = 9 ' pipes-tab columns 7 Full, 8 Partial, 9 Start, 10 End (SizingCostDatabase_UC.ModifyHeaderAndAssignRows.vb)
     colDurationEndCol = 10
     colDurStartRB = 7
     colDurEndRB = 8
 End Enum
 
-''' <summary>Used in OptionsUnitItems_UC.vb, Pipe_Cls.25.vb.</summary>
+''' <summary>Used in OptionsUnitItems_UC.vb, Pipe_Cls.FillPopUp.vb.</summary>
 Public Enum eUnitFamily
     ' No family the code shows: the 45 families (0-44, SetUpUnitArray) hold no custom one and custom
     ' units join any family (EditCustomUnit). A guess, past the families.
@@ -1406,7 +1406,7 @@ Public Enum FluidProperty
     SolidDensity = 12 ' guessed: no fluid property index; past fluidPropertyMax (11), matches none
 End Enum
 
-''' <summary>Used in SolveMod.45.vb.</summary>
+''' <summary>Used in SolveMod.FlowPathsAndIterateForm.vb.</summary>
 Public Enum SolutionDataClass
     ' Tolerance types 0 absolute, 1 relative, 2 either, 3 both (AS_ToleranceUC.vb:498-580); relaxation 0
     ' automatic, 1 fixed (AS_IterationsUC.vb:517-519); methods the stored 2-7 (SolutionMethodEnum's comment).
@@ -1435,10 +1435,10 @@ Public Enum SolutionDataClass
     METHOD_LUMPED_ISOTHERMAL = 7
 End Enum
 
-''' <summary>Used in GraphData_Form.19.vb, JunctionCommon.4.vb, SOLVE.Mod.vb.</summary>
+''' <summary>Used in GraphData_Form.PumpCurveChecksAndTransientLists.vb, JunctionCommon.InitialSolverData.vb, SolveMod.SolverSetupAndConnections.vb.</summary>
 Public Enum CompTypeEnum
     ' JctType codes and NumberOfComponentTypes indices (JunctionTypeEnum): the pumps (listed as
-    ' "Compressors/Fans"), the heat exchangers, the tanks; the five valve kinds GraphData_Form.19.vb
+    ' "Compressors/Fans"), the heat exchangers, the tanks; the five valve kinds GraphData_Form.PumpCurveChecksAndTransientLists.vb
     ' sums and lists together are the five valve junction types (which name is which is not shown).
     compPump = 17
     comptypeCOMPRESSOR = 17
@@ -1456,9 +1456,9 @@ Public Enum CompTypeEnum
     CompTypeHeatExchanger = 15
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum eGridHeatTransferRow
-    Insulation_1 = 3 ' Header/Units are grid rows; the rest are compared with Row - 1 (Pipe_Form.15.vb: rows 2 inner, 3 wall, 4-6 insulation, 7 external)
+    Insulation_1 = 3 ' Header/Units are grid rows; the rest are compared with Row - 1 (Pipe_Form.HeatTransferGridSetup.vb: rows 2 inner, 3 wall, 4-6 insulation, 7 external)
     Insulation_3 = 5
     Header = 0
     Units = 1
@@ -1467,9 +1467,9 @@ Public Enum eGridHeatTransferRow
     Inner = 1
 End Enum
 
-''' <summary>Used in Workspace_Layers_Module.2.vb, Workspace_Layers_Module.4.vb.</summary>
+''' <summary>Used in Workspace_Layers_Module.StandardLayersAndTextParams.vb, Workspace_Layers_Module.InsertAndDeleteLayers.vb.</summary>
 Public Enum LayerObjectTypeEnum
-    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186),
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.LayersAndRecursiveWrites.vb:138-186),
     ' 4 annotation (AnnotationMgr_Form.vb:202-210).
     LayerObjectTypeJunction = 1
     LayerObjectTypePipe = 2
@@ -1479,19 +1479,19 @@ Public Enum LayerObjectTypeEnum
     Annotation = 4
 End Enum
 
-''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.11.vb, Insulation.vb and 4 more.</summary>
+''' <summary>Used in DBManage_Insulation_Form.vb, HeatExchanger.JctPropertiesOK.vb, Insulation.vb and 4 more.</summary>
 Public Enum CurveFitTypeEnum
     ' Curve-fit codes as the objects store them (curvefittypeEnums): 1 polynomial and 2 X-Y data for
-    ' pumps (SolveMod.77.vb:126-132, Pump.10.vb:278), heat exchangers (HeatExchanger.3.vb:55-67)
+    ' pumps (SolveMod.JctLossData.vb:126-132, Pump.FillJctTypeMDGrid.vb:278), heat exchangers (HeatExchanger.FillJctTypeGrid.vb:55-67)
     ' and insulation (InsulationMaterialThermal.vb:320-382); a fluid's polynomial is -3
-    ' (SOLVMOD2.15.vb:851 tests -3 where SOLVMOD2.16.vb:21 tests HighPolynomial12th), its table 2.
+    ' (SOLVMOD2.MixtureJctEnthalpies.vb:851 tests -3 where SOLVMOD2.TableLookupAndKnownHoProps.vb:21 tests HighPolynomial12th), its table 2.
     fitPolynomial = 1
     PointPairs = 2
     cfEquation = 1
     cfXY = 2
     iPolynomial5 = 1
     RawData = 2
-    TypeNoCurveFit = 1 ' shows the fit's constants (Pump.17.vb:119)
+    TypeNoCurveFit = 1 ' shows the fit's constants (Pump.FillJctTypePopUp.vb:119)
     TypeXY = 2
     HighPolynomial12th = -3
     CurveFit_Table = 2
@@ -1499,9 +1499,9 @@ Public Enum CurveFitTypeEnum
     CurveFitTypeTable = 2
 End Enum
 
-''' <summary>Used in CommonFiles.vb, Fluid_Mod.vb, MDI_Form.11.vb and 3 more.</summary>
+''' <summary>Used in CommonFiles.vb, Fluid_Mod.vb, MDI_Form.InitializeAndAnalysisMenu.vb and 3 more.</summary>
 Public Enum PathEnum
-    Logs = 15 ' PathObj indexes as FileIO_Mod.7.vb sets them up (= pathtypeEnum, FileIO_Mod.22.vb)
+    Logs = 15 ' PathObj indexes as FileIO_Mod.GlobalPathSetup.vb sets them up (= pathtypeEnum, FileIO_Mod.FilePathAndAPIInfoClasses.vb)
     PrimaryProjectPath = 9
     PathChempak = 9
     PathDebug
@@ -1519,11 +1519,11 @@ Public Enum PathEnum
     SOLUTION_PARAMETRIC
 End Enum
 
-''' <summary>Used in Pump.17.vb.</summary>
+''' <summary>Used in Pump.FillJctTypePopUp.vb.</summary>
 Public Enum engineeringUnitEnum
-    ' Unit families of the pump's popup lines, as the pump window loads those units (Pump_Form.10.vb:24
-    ' diameter, .13.vb:412 pressure, .15.vb:382/435/453 length, mass flow and pressure difference,
-    ' .16.vb:158 volume flow); the others by the family constants' names (GlobalDeclarations.vb:774-818).
+    ' Unit families of the pump's popup lines, as the pump window loads those units (Pump_Form.NewJctLoadAndLabels.vb:24
+    ' diameter, Pump_Form.PumpCurveGraph.vb:412 pressure, Pump_Form.SpeedAndTypeOptions.vb:382/435/453 length, mass flow and pressure difference,
+    ' Pump_Form.ModelTabsOptionEvents.vb:158 volume flow); the others by the family constants' names (GlobalDeclarations.vb:774-818).
     de = 10
     da = 6
     dt = 7
@@ -1537,7 +1537,7 @@ Public Enum engineeringUnitEnum
     eff = 22
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.13.vb, Tank.7.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.TransientGridLoad.vb, Tank.FillJctTypePopUp.vb.</summary>
 Public Enum eUnitType
     ePressureGauge = 6
     eTemperature = 7
@@ -1551,15 +1551,15 @@ Public Enum eUnitType
     HeatRate = 25
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.ModifyGridClick.vb.</summary>
 Public Enum dbGRDModifyMultRangeCols
-    colMultMin = 2 ' pipes-tab multiplier columns 2-5 (SizingCostDatabase_UC.4.vb)
+    colMultMin = 2 ' pipes-tab multiplier columns 2-5 (SizingCostDatabase_UC.ModifyHeaderAndAssignRows.vb)
     colMultMax = 5
 End Enum
 
-''' <summary>Used in EPANetFile.3.vb, Pump.6.vb, Solver3.vb.</summary>
+''' <summary>Used in EPANetFile.Export.vb, Pump.TransientTextAndConsistency.vb, Solver3.vb.</summary>
 Public Enum PumpTypes
-    ' The pump's PumpType codes (SolveMod.46.vb:448-461): 0 the curve pump, 1 fixed volume flow, 2
+    ' The pump's PumpType codes (SolveMod.JctSpecificData.vb:448-461): 0 the curve pump, 1 fixed volume flow, 2
     ' fixed mass flow, 3 fixed head, 4 fixed pressure rise, 5 the unitless ratio, 6 the
     ' displacement pump whose flow is volume times density.
     CurveTypeSetting = 0
@@ -1576,10 +1576,10 @@ Public Enum PumpTypes
     typeCompressor = 10
 End Enum
 
-''' <summary>Used in Pump.6.vb.</summary>
+''' <summary>Used in Pump.TransientTextAndConsistency.vb.</summary>
 Public Enum PumpControlTypes
     ' The pump's ControlType, PumpCtrlTypeEnum's codes; no control (0) is the speed the pump runs at
-    ' (Pump.8.vb:56: type 0 with control 0 takes a speed).
+    ' (Pump.ChangeJctSpecificParams.vb:56: type 0 with control 0 takes a speed).
     ControlFlowVolume = 1
     ControlFlowMass = 2
     ControlDischargeEGL = 3
@@ -1589,15 +1589,15 @@ Public Enum PumpControlTypes
     ControlSpeed = 0
 End Enum
 
-''' <summary>Used in SOLVMOD2.26.vb, SolveMod.86.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressorDP.vb, SolveMod.DesignVariableUpdates.vb.</summary>
 Public Enum JctEnd
-    JEND = 2 ' pipe ends as JctIndexAtPipeEnd reads them (1 upstream, 2 downstream); the choked pipe's downstream end for forward flow (SOLVMOD2.26.vb:92-111)
+    JEND = 2 ' pipe ends as JctIndexAtPipeEnd reads them (1 upstream, 2 downstream); the choked pipe's downstream end for forward flow (SOLVMOD2.CompressorDP.vb:92-111)
     IEND = 1
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.3.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.FormLoadAndComponentGrid.vb.</summary>
 Public Enum ExportAssociationGridColumnEnum
-    ExportType = 2 ' grid columns as ExcelExportManager_Form.12.vb fills them (Cols = 14)
+    ExportType = 2 ' grid columns as ExcelExportManager_Form.SaveLoadExportItems.vb fills them (Cols = 14)
     SourceDestinationType = 3
     ObjectLookup = 4
     ObjectParam = 5
@@ -1612,7 +1612,7 @@ Public Enum ExportAssociationGridColumnEnum
     AddComments = 12
 End Enum
 
-''' <summary>Used in JunctionCommon.2.vb.</summary>
+''' <summary>Used in JunctionCommon.CopyDataFromGrid.vb.</summary>
 Public Enum geEnumGridComboListJctSWO
     geJctDoNotChange
     geJctFillBlanks = 2 ' indexes of CommonStrings.GetGEJctGridComboListText: 2 Add (sets bits), 4 Remove (clears bits)
@@ -1620,7 +1620,7 @@ Public Enum geEnumGridComboListJctSWO
     geJctDoNotAddDelete
 End Enum
 
-''' <summary>Used in Junction_Mod.9.vb.</summary>
+''' <summary>Used in Junction_Mod.EquationImageAndFinalXfer.vb.</summary>
 Public Enum IndependentPropertyEnums
     cndpdInd_DischargeQ
     cndpdInd_DischargeM
@@ -1628,7 +1628,7 @@ Public Enum IndependentPropertyEnums
     cndpdInd_ReducedRadius
 End Enum
 
-''' <summary>Used in AS_SolutionMethodUC.5.vb, LibraryBrowser_UC.7.vb, SolveMod_InitialGuess.vb.</summary>
+''' <summary>Used in AS_SolutionMethodUC.ToleranceTypeOptions.vb, LibraryBrowser_UC.BrowseAndEditContent.vb, SolveMod_InitialGuess.vb.</summary>
 Public Enum CompType
     Heat_Exchanger = 15 ' Select Case JctType / NumberOfComponentTypes index: JunctionTypeEnum numbers (PLTmdm known pressure, CmpndOr1WayVlv relief, VlvCntrl PRV/PSV/FCV); 0 (None) = no such type
     Tank = 2
@@ -1644,15 +1644,15 @@ Public Enum CompType
     Compressor = 0
 End Enum
 
-''' <summary>Used in SolveMod.62.vb.</summary>
+''' <summary>Used in SolveMod.ValveStateAndSolutionProgress.vb.</summary>
 Public Enum pipelegnumEnum
-    pipelegdown = 2 ' a junction's pipe slots, as ConstantsRevMod.pipelegnumEnum, which the same routines use (SolveMod.62.vb: JctCondString 1 "Upstream", 2 "Downstream")
+    pipelegdown = 2 ' a junction's pipe slots, as ConstantsRevMod.pipelegnumEnum, which the same routines use (SolveMod.ValveStateAndSolutionProgress.vb: JctCondString 1 "Upstream", 2 "Downstream")
     pipelegupstream = 1
 End Enum
 
-''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
 Public Enum ReliefValveLossTypeConstants
-    ' The relief valve's LossType codes (ReliefValve.5.vb:29-52): the form's options write 0 Cv, 7 Kv,
+    ' The relief valve's LossType codes (ReliefValve.FillJctTypeMDGrid.vb:29-52): the form's options write 0 Cv, 7 Kv,
     ' 12 Cd with area, 1 K, 3 resistance curve, 5 Cv variable, 8 Kv variable; 2 is K variable.
     CvConstant = 0
     KvConstant = 7
@@ -1664,14 +1664,14 @@ Public Enum ReliefValveLossTypeConstants
     KVariable = 2
 End Enum
 
-''' <summary>Used in ModelData_Mod.6.vb.</summary>
+''' <summary>Used in ModelData_Mod.FillMDGSC.vb.</summary>
 Public Enum PipeEndType
-    Inlet = 1 ' a goal's Object1Location: 1 inlet, 2 outlet, 0 neither (GSCMgr_Form.3.vb:371-380, AS_GSCGoalsUC.2.vb:365-372)
+    Inlet = 1 ' a goal's Object1Location: 1 inlet, 2 outlet, 0 neither (GSCMgr_Form.NewItemsAndTransferData.vb:371-380, AS_GSCGoalsUC.SetupAndTransferData.vb:365-372)
     Outlet = 2
     NotAtEnd = 0
 End Enum
 
-''' <summary>Used in Optimization_Mod.14.vb.</summary>
+''' <summary>Used in Optimization_Mod.OptimizeContinuousAndDefaults.vb.</summary>
 Public Enum GA_Ctrl_Enum
     GACtrlSeedOption
     GACtrlCrossoverType
@@ -1700,7 +1700,7 @@ Public Enum optobjRefersToTypeEnum
     optTargetCustomKBase = 3 ' Guessed
 End Enum
 
-''' <summary>Used in AssignedFlow.vb, RENVEVIAGraphFunctions.3.vb, SOLVMOD2.vb.</summary>
+''' <summary>Used in AssignedFlow.vb, AFTGraphFunctions.TransientXTSSeries.vb, SOLVMOD2.vb.</summary>
 Public Enum UnitsFamilyEnum
     PRESSURE = 6
     TEMPERATURE = 7
@@ -1712,18 +1712,18 @@ Public Enum UnitsFamilyEnum
     Resistance = 18
 End Enum
 
-''' <summary>Used in ControlValve.vb, OutputControl_Form.13.vb, Pump.10.vb.</summary>
+''' <summary>Used in ControlValve.vb, OutputControl_Form.DisplayOptionsAndColors.vb, Pump.FillJctTypeMDGrid.vb.</summary>
 Public Enum UnitsFamily
     UnitsControlValveCvcBackPressure
     UnitsControlValveCvcUpstream
     UnitsControlValveOtherBackPressure
     UnitsNone
-    ufPressure = 6 ' unit family index (Units_Mod.9.vb)
+    ufPressure = 6 ' unit family index (Units_Mod.UnitArraySetup.vb)
     ufAxialLength = 0
     ufTemperature = 7
 End Enum
 
-''' <summary>Used in Output_Mod.5.vb.</summary>
+''' <summary>Used in Output_Mod.OutputParameterLists.vb.</summary>
 Public Enum PipeInternalParamID
     SegmentLength = 1 ' internal columns run 1 to 33 (Output_Mod.SetPipeInternalOutputs; literal IDs 17 to 33 follow these)
     Jm
@@ -1743,13 +1743,13 @@ Public Enum PipeInternalParamID
     FlowRegime
 End Enum
 
-''' <summary>Used in CheckValve_Form.7.vb, Valve.10.vb.</summary>
+''' <summary>Used in CheckValve_Form.LoadCheckValveData.vb, Valve.LossFactorAndMultipliers.vb.</summary>
 Public Enum LossTypes
     optEquiv = 10 ' the valve's equivalent length (Valve.vb:72)
     optLossCv = 18 ' Guessed: no code shows it; off 1, the K
-    optLoss = 7 ' the valve's Kv (converted to Cv, Valve.10.vb:425) and Cv (Valve.10.vb:536: a Kv or Cv valve)
+    optLoss = 7 ' the valve's Kv (converted to Cv, Valve.LossFactorAndMultipliers.vb:425) and Cv (Valve.LossFactorAndMultipliers.vb:536: a Kv or Cv valve)
     optCVCdA = 0
-    CheckValveK = 0 ' the check valve's Cv, Kv, K and curve as the form shows them (CheckValve.4.vb:69-85)
+    CheckValveK = 0 ' the check valve's Cv, Kv, K and curve as the form shows them (CheckValve.ModelDataGridFill.vb:69-85)
     KvConstant = 7
     Constant = 1
     CheckValveCast = 19 ' Guessed: no code shows it; off 7, the Kv
@@ -1759,7 +1759,7 @@ End Enum
 ''' <summary>Used in Fluid_Mod.vb.</summary>
 Public Enum variablepropertyCode
     ' Values of Fluid.IndependentVariableType: Fluid.InterpolatedColumn reads the Newtonian columns for
-    ' 0 and 1, power-law K and n for 3, and K, n and yield stress for 5; SolveMod.63.vb takes 0 as
+    ' 0 and 1, power-law K and n for 3, and K, n and yield stress for 5; SolveMod.LegStatusAndTempRange.vb takes 0 as
     ' temperature. 2 and 4 follow the order of Fluid_Mod.FluidIndVarText.
     varpropSolids = 1
     varpropTemperaturePowerLaw = 3
@@ -1769,13 +1769,13 @@ Public Enum variablepropertyCode
     varpropHerschelBulkley = 5
 End Enum
 
-''' <summary>Used in Pipe_Cls.5.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillEditGrid.vb.</summary>
 Public Enum optDataSourceEnum
     optDHTUSER
     optDHTPIPELIB
 End Enum
 
-''' <summary>Used in DBManager_Form.6.vb.</summary>
+''' <summary>Used in DBManager_Form.ConnectionAndTransferDB.vb.</summary>
 Public Enum dbcategoryPrefIndex
     dbcategoryOutputPref
     dbcategoryWorkspacePref
@@ -1787,7 +1787,7 @@ Public Enum dbcategoryPrefIndex
     dbcategoryVRColors
 End Enum
 
-''' <summary>Used in Junction_Mod.11.vb.</summary>
+''' <summary>Used in Junction_Mod.BaseAreaRatioAndMultipliers.vb.</summary>
 Public Enum UnitsDataIndices
     VolumetricFlow = 4
     MassFlow = 5
@@ -1798,16 +1798,16 @@ Public Enum UnitsDataIndices
     TimeUnits = 24
 End Enum
 
-''' <summary>Used in PumpSuggestForm.5.vb.</summary>
+''' <summary>Used in PumpSuggestForm.InternetDataAndSourceOptions.vb.</summary>
 Public Enum MapParamEnum
     Head
-    VolumeFlow = 4 ' unit family index (Units_Mod.9.vb)
+    VolumeFlow = 4 ' unit family index (Units_Mod.UnitArraySetup.vb)
     AxialLength = 0
     Pressure = 6
     MassFlow = 5
 End Enum
 
-''' <summary>Used in ControlValve_Form.5.vb, Graphics.6.vb, SolveMod.67.vb.</summary>
+''' <summary>Used in ControlValve_Form.TransientGraphAndUnload.vb, Graphics.SelectedJunctionVRValues.vb, SolveMod.GeneralFlowBalance.vb.</summary>
 Public Enum JunctionEnum
     jctPump = 17 ' compared with JctObj().JctType: JunctionTypeEnum numbers; 0 (None) = no such junction type here
     jctValve = 8
@@ -1827,7 +1827,7 @@ Public Enum JunctionEnum
     jctControlValve = 9
 End Enum
 
-''' <summary>Used in DBManager_Form.5.vb.</summary>
+''' <summary>Used in DBManager_Form.DBSectionItems.vb.</summary>
 Public Enum CommonGraphicsBitmaps
     PipeSection
     Database
@@ -1841,11 +1841,11 @@ Public Enum CommonGraphicsBitmaps
     RemoteSalaryFile
 End Enum
 
-''' <summary>Used in Junction_Mod.8.vb.</summary>
+''' <summary>Used in Junction_Mod.CommonDataTransfer.vb.</summary>
 Public Enum BaseAreaSelectEnum
     ' The junction's base area type, BaseAreaTypeEnum's (first commit): 0 upstream, 1 downstream,
     ' 2 user area, 3 user diameter, 4 upstream reduced, 5 downstream reduced (the last, as
-    ' LoadUserBaseAreaTypes' loop, Junction_Mod.8.vb:94, needs).
+    ' LoadUserBaseAreaTypes' loop, Junction_Mod.CommonDataTransfer.vb:94, needs).
     baseAreaUpPipe = 0
     baseAreaDownPipeReduced = 5
     baseAreaUpPipeReduced = 4
@@ -1856,13 +1856,13 @@ End Enum
 
 ''' <summary>Used in AreaChange.vb.</summary>
 Public Enum iTransitionOption
-    transContraction = 2 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.4.vb:21-24), as ExpandContractTypeEnum
+    transContraction = 2 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.ShapeOptionsAndDesignAlerts.vb:21-24), as ExpandContractTypeEnum
     transExpansion = 1
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum eGridHeatTransferCol
-    Thickness = 4 ' GRD_HeatTransfer columns as Pipe_Form.15.vb sets their headers
+    Thickness = 4 ' GRD_HeatTransfer columns as Pipe_Form.HeatTransferGridSetup.vb sets their headers
     ConductivityHeatTransferCoef = 3
     QDot = 6
     Applies = 1
@@ -1870,19 +1870,19 @@ Public Enum eGridHeatTransferCol
     HTArea = 5
 End Enum
 
-''' <summary>Used in ScenarioManager.6.vb. OpenBuildFile reads 0 from ReadAllScenarios as success.</summary>
+''' <summary>Used in ScenarioManager.AddAndReadScenarios.vb. OpenBuildFile reads 0 from ReadAllScenarios as success.</summary>
 Public Enum appErrorCodes
     appErrOpeningProjectFile = -1
     appSuccess = 0
 End Enum
 
-''' <summary>Used in Spray.9.vb.</summary>
+''' <summary>Used in Spray.ScenarioDataAndDefaults.vb.</summary>
 Public Enum ScenarioActionTypes
     Compare = 3 ' ActionType: 1 add set, 2 update, 3 compare, 4 delete (CommonStrings.vb:863); the data origin is set
     Save = 4 ' on 4 as Bend.vb:2856 does
 End Enum
 
-''' <summary>Used in Pipe_Form.9.vb.</summary>
+''' <summary>Used in Pipe_Form.ElevGridKeyDownAndLoad.vb.</summary>
 Public Enum GeometryValues
     CircularIndex
     MultipleCirc
@@ -1891,39 +1891,39 @@ Public Enum GeometryValues
     FixedRectangularIndex
 End Enum
 
-''' <summary>Used in JunctionMorph_Mod.vb, Pipe_Cls.17.vb, Pipe_Cls.2.vb and 1 more.</summary>
+''' <summary>Used in JunctionMorph_Mod.vb, Pipe_Cls.ConstraintsAndDesignAlerts.vb, Pipe_Cls.CostLinkAndSegmentProperties.vb and 1 more.</summary>
 Public Enum GeometryEnum
     ' A pipe's Geometry codes (GlobalDeclarations.PipeGeomEnum: 0 cylindrical, 1 annulus, 2
     ' non-cylindrical by area and wetted perimeter, 3 helical coil, 4 rectangular duct; the Model Data
-    ' grid shows each one's dimensions by them, Pipe_Cls.11.vb:545-600), by what each branch does.
-    CylinderType = 0 ' the ID alone (Pipe_Cls.22.vb IDChange)
+    ' grid shows each one's dimensions by them, Pipe_Cls.FillMDGrid.vb:545-600), by what each branch does.
+    CylinderType = 0 ' the ID alone (Pipe_Cls.SetConnectedJcts.vb IDChange)
     RectangularTankType = 1 ' Guessed: no pipe geometry of this name; kept where it was
     DuctType = 4 ' width and height give the area and hydraulic diameter
     OpenChannelFlowType = 2 ' area and wetted perimeter
     geometryCollection = 5 ' Guessed: no pipe geometry of this name; past the codes (it was 4, the duct's)
-    geometryCylinder = 0 ' a circle on the reduced hydraulic diameter (Pipe_Cls.17.vb)
+    geometryCylinder = 0 ' a circle on the reduced hydraulic diameter (Pipe_Cls.ConstraintsAndDesignAlerts.vb)
     geometrySpecifyAreaAndDepth = 1 ' pi/4 (outer^2 - inner^2): the annulus
     geometrySpecifyAreaFreeSurface = 2 ' the given area unchanged
     geometryWindTunnel = 4 ' the solver's duct width and height
-    geoTunnelRect = 4 ' resized through DuctSizeChange (Pipe_Cls.2.vb), which takes Geometry 4 (Pipe_Cls.29.vb:417)
-    AreaUnit = 1 ' unit family index (Units_Mod.9.vb)
+    geoTunnelRect = 4 ' resized through DuctSizeChange (Pipe_Cls.CostLinkAndSegmentProperties.vb), which takes Geometry 4 (Pipe_Cls.PropertyUpdatesAndVertices.vb:417)
+    AreaUnit = 1 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in ModelData_Mod.6.vb.</summary>
+''' <summary>Used in ModelData_Mod.FillMDGSC.vb.</summary>
 Public Enum GSCGoalOperator
-    eEqual = 2 ' the goal operators as the goal seek page writes them: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342)
+    eEqual = 2 ' the goal operators as the goal seek page writes them: >= 1, = 2, <= 3 (AS_GSCGoalsUC.SetupAndTransferData.vb:333-342)
     eGreaterThanOrEqual = 1
     eLessThanOrEqual = 3
 End Enum
 
-''' <summary>Used in SolveMod.91.vb.</summary>
+''' <summary>Used in SolveMod.IsolatedRunsAndPumpStations.vb.</summary>
 Public Enum ptObj
     ptSolnStat_NotYetCalculated
     ptref_Up
     ptref_Dn
 End Enum
 
-''' <summary>Used in Optimization_Mod.23.vb.</summary>
+''' <summary>Used in Optimization_Mod.OptimizeGA.vb.</summary>
 Public Enum OptimizationCodeEnum
     ' Compared with OptimizationData.Method. Names the code uses for which no stored value is known:
     ' numbered after the sizing methods (optMethodEnum, 1 to 13), so they match no method a model holds.
@@ -1934,9 +1934,9 @@ Public Enum OptimizationCodeEnum
     GADiscreteDotDiscrete
 End Enum
 
-''' <summary>Used in JunctionCommon.9.vb.</summary>
+''' <summary>Used in JunctionCommon.MDSelectionAndHeader.vb.</summary>
 Public Enum MDParamEnum
-    ' A junction's common model-data codes, as its list and value lookup take them (JunctionCommon.8.vb:441-605, 638-655:
+    ' A junction's common model-data codes, as its list and value lookup take them (JunctionCommon.MDSettingsAndGrid.vb:441-605, 638-655:
     ' 2 name, 9 defined, 5 elevation, 14 design factor, 6/7 initial pressure/temperature, 10 pipes, 3 library source,
     ' 30 design alerts, 101 special condition, 4 number/name, 11 workspace, 12 output).
     Name = 2
@@ -1955,13 +1955,13 @@ Public Enum MDParamEnum
     ShowInOutput = 12
 End Enum
 
-''' <summary>Used in Pump_Form.21.vb.</summary>
+''' <summary>Used in Pump_Form.GridKeysAndRecipCompressor.vb.</summary>
 Public Enum EventOperators_Enum
     ' "Equal To" is operator 2 and sits at list index 2 (optOperatorTypeEqual; the twin forms compare 2).
     Equal = 2
 End Enum
 
-''' <summary>Used in Pipe_Form.2.vb.</summary>
+''' <summary>Used in Pipe_Form.ArrangeForm.vb.</summary>
 Public Enum EquivLengthColumnsEnum
     equivLengthColumnLossType
     equivLengthColumnQuantity
@@ -1976,10 +1976,10 @@ Public Enum propertyStatusEnum
     propertyDefined
 End Enum
 
-''' <summary>Used in CheckValve.2.vb.</summary>
+''' <summary>Used in CheckValve.SolverSetupAndGridCopy.vb.</summary>
 Public Enum lossvaluetypeEnum
     ReadValue = 0 ' Guessed
-    ReadTSOR = 0 ' the check valve's Cv, Kv and K (CheckValve.4.vb:69-82), as the messages name them
+    ReadTSOR = 0 ' the check valve's Cv, Kv and K (CheckValve.ModelDataGridFill.vb:69-82), as the messages name them
     ReadKv = 7
     CurveFitK = 1
 End Enum
@@ -1991,7 +1991,7 @@ Public Enum gscElementEnum
     gscElementPctOpen
 End Enum
 
-''' <summary>Used in SolveMod.48.vb.</summary>
+''' <summary>Used in SolveMod.JctVarLossAndSolutionControl.vb.</summary>
 Public Enum eFlowOption
     Mass
     Volumetric
@@ -1999,20 +1999,20 @@ Public Enum eFlowOption
     PercentOfDesign
 End Enum
 
-''' <summary>Used in AFTAPIParameters.12.vb, CheckValve.vb, ControlValve.10.vb and 30 more.</summary>
+''' <summary>Used in AFTAPIParameters.ResultClassesAndParamEnums.vb, CheckValve.vb, ControlValve.ListItemsAndDataConsistency.vb and 30 more.</summary>
 Public Enum ValveType
     BackPressureRelief
     ConstantSetpointRelief
     Item2
     Item1
     Pressure
-    PRV = 0 ' the control valve's ValveType as its window writes it (ControlValve_Form.9.vb:243-252)
+    PRV = 0 ' the control valve's ValveType as its window writes it (ControlValve_Form.JctLoadAndDataTransfer.vb:243-252)
     PSV = 1
     FCV = 2
     PDCV = 3
 End Enum
 
-''' <summary>Used in CurveFit_Form.15.vb, Junction_Mod.10.vb, Pipe_Cls.15.vb and 1 more.</summary>
+''' <summary>Used in CurveFit_Form.GraphUpdate.vb, Junction_Mod.CurveDisplayAndParamText.vb, Pipe_Cls.MDParameterValue.vb and 1 more.</summary>
 Public Enum unitfamilies
     pressure = 6
     PressureIncoming = 6
@@ -2035,7 +2035,7 @@ Public Enum unitfamilies
     FAMILY_PRESSURECHANGE = 6
 End Enum
 
-''' <summary>Used in CurveFit_Form.23.vb.</summary>
+''' <summary>Used in CurveFit_Form.ShowFluidPropertyData.vb.</summary>
 Public Enum independentvareumEnum
     Temperature
     Quality
@@ -2045,7 +2045,7 @@ Public Enum independentvareumEnum
     Enthalpy
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.4.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.MaterialSizeAndFriction.vb.</summary>
 Public Enum eRoughnessType
     Relative
     Resistance
@@ -2058,10 +2058,10 @@ Public Enum eRoughnessType
     Trent
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.4.vb, Pipe_Cls.19.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.MaterialSizeAndFriction.vb, Pipe_Cls.ParseData.vb.</summary>
 Public Enum eParameterDataType
     DiameterLarge
-    FlowMass = 5 ' unit family index (Units_Mod.9.vb)
+    FlowMass = 5 ' unit family index (Units_Mod.UnitArraySetup.vb)
     FlowVolume = 4
     HeatRateConstant = 17
     HeatRate = 25
@@ -2069,14 +2069,14 @@ Public Enum eParameterDataType
     Thickness = 10
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum eInsulationDataSource
     From_Library
     From_Custom_Library
     User_Entered
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eFracTransientModel
     eHSSLUS
     eHSSISI
@@ -2084,12 +2084,12 @@ Public Enum eFracTransientModel
     eDistributedVCT
 End Enum
 
-''' <summary>Used in Dialog_Mod.6.vb. Iter is the last toolbox tool (ToolboxData runs 1 to 29).</summary>
+''' <summary>Used in Dialog_Mod.SavePrintAndToolboxPrefs.vb. Iter is the last toolbox tool (ToolboxData runs 1 to 29).</summary>
 Public Enum UserFriendlyTypeEnum
     Iter = 29
 End Enum
 
-''' <summary>Used in DBManage_Material_Form.3.vb.</summary>
+''' <summary>Used in DBManage_Material_Form.InsulationEditAndItemDelete.vb.</summary>
 Public Enum SourceTypeEnum
     DBUser
     DBLocal
@@ -2099,7 +2099,7 @@ Public Enum SourceTypeEnum
     DBNetwork
 End Enum
 
-''' <summary>Used in Optimization_Mod.2.vb.</summary>
+''' <summary>Used in Optimization_Mod.OptControlStatus.vb.</summary>
 Public Enum OutputParameterIndexEnum
     ' The cost ones are compared with the cost report table's IDs: its twin costreportOutputEnum's numbers.
     pipeOutCostOperation = 15
@@ -2112,7 +2112,7 @@ Public Enum OutputParameterIndexEnum
     jctOutSizingMsg = 0 ' Guessed: as pipeOutSizingMsg
 End Enum
 
-''' <summary>Used in Optimization_Mod.22.vb, Optimization_Mod.26.vb.</summary>
+''' <summary>Used in Optimization_Mod.RangeSetsJctListsAndGA.vb, Optimization_Mod.ContinuousDataToPipes.vb.</summary>
 Public Enum OptimizationLevelEnum
     OptimizePipes
     Fine
@@ -2130,9 +2130,9 @@ Public Enum ModJctType
     diJValve = 8
 End Enum
 
-''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum JctLossTypeEnum
-    ' The relief valve's LossType codes as its form reads them into its options (ReliefValve.5.vb:29-52).
+    ' The relief valve's LossType codes as its form reads them into its options (ReliefValve.FillJctTypeMDGrid.vb:29-52).
     Constant_Cv = 0
     Constant_Kv_ZeroLift = 7
     Constant_K = 1
@@ -2143,7 +2143,7 @@ Public Enum JctLossTypeEnum
     Constant_CdA = 12
 End Enum
 
-''' <summary>Used in SolveMod.78.vb.</summary>
+''' <summary>Used in SolveMod.TransientUpdate.vb.</summary>
 Public Enum HeatExchangerTypeEnum
     HexRate
     HexTSI
@@ -2159,7 +2159,7 @@ Public Enum HeatExchangerTypeEnum
     HexEnthMult
 End Enum
 
-''' <summary>Used in Pipe_Cls.25.vb, Pipe_Form.5.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillPopUp.vb, Pipe_Form.ButtonsAndFrictionCombos.vb.</summary>
 Public Enum FrictionMethodEnum
     froughDiameter
     froughDimensionless
@@ -2175,7 +2175,7 @@ Public Enum FrictionMethodEnum
     ColebrookWhite
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
+''' <summary>Used in AS_Fluid_GasUC.TransferFluidData.vb.</summary>
 Public Enum FluidDatabase
     ' SystemData.DatabaseSource codes the property routines test (1 standard, 2 Chempak, 4 steam
     ' tables, 6 REFPROP), as in ComponentData.FluidDatabase.
@@ -2202,7 +2202,7 @@ Public Enum EnumAWKError
     AWKERROR_OVERFLOW
 End Enum
 
-''' <summary>Used in FileIO_Mod.21.vb.</summary>
+''' <summary>Used in FileIO_Mod.ExcelExportValues.vb.</summary>
 Public Enum CrmDataType
     jctPump = 17 ' compared with JctObj().JctType: JunctionTypeEnum numbers (one control valve type, 9)
     jctCtlValveLiq = 9
@@ -2214,9 +2214,9 @@ Public Enum CrmDataType
     jctTank = 2
 End Enum
 
-''' <summary>Used in ReliefValve.2.vb.</summary>
+''' <summary>Used in ReliefValve.FillJctTypeGrid.vb.</summary>
 Public Enum reliefvalveLossTypeEnum
-    ' The relief valve's LossType codes (ReliefValve.5.vb:29-52).
+    ' The relief valve's LossType codes (ReliefValve.FillJctTypeMDGrid.vb:29-52).
     reliefValveLossTypeConstantCV = 0
     reliefValveLossTypeConstantK = 1
     reliefValveLossTypeVariableCurveFit = 2
@@ -2230,7 +2230,7 @@ Public Enum reliefvalveLossTypeEnum
     reliefValveLossTypeConstantCdA = 12
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum optOptimizeFlagEnum
     optSizeOptFlag
     optCostInOptFlag
@@ -2238,7 +2238,7 @@ Public Enum optOptimizeFlagEnum
     optDependentActionFlag
 End Enum
 
-''' <summary>Used in SOLVMOD2.5.vb.</summary>
+''' <summary>Used in SOLVMOD2.SprayJctAndSaturationTemp.vb.</summary>
 Public Enum jctypeEnum
     objSPLITTER
     objMANIFOLDGAS
@@ -2252,27 +2252,27 @@ Public Enum jctypeEnum
     objORIFICE
 End Enum
 
-''' <summary>Used in Optimization_Mod.5.vb.</summary>
+''' <summary>Used in Optimization_Mod.CheckModelSetup.vb.</summary>
 Public Enum jctypEnum
     optJPump = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
     optJControlValve = 9
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eComponentCategory
     Centrifugal
     PositiveDisplacement
     InterstageBleedPump
 End Enum
 
-''' <summary>Used in Tank.8.vb.</summary>
+''' <summary>Used in Tank.FillJctTypeGrid.vb.</summary>
 Public Enum TankModelType
     kTank
     kTankFinite
     kTankPipeEnd
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum PipeRoughnessEnum
     ESPDMethod
     Fraction
@@ -2289,7 +2289,7 @@ End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
 Public Enum ExpandContractTypeEnum
-    juncExpansion = 1 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.4.vb:21-24), 0 none (custom data, AreaChange.frm.vb:74)
+    juncExpansion = 1 ' Transition: 1 expansion, 2 contraction (AreaChange_Form.ShapeOptionsAndDesignAlerts.vb:21-24), 0 none (custom data, AreaChange.frm.vb:74)
     juncContraction = 2
     juncXXExpandContract = 0
 End Enum
@@ -2316,7 +2316,7 @@ Public Enum nomGeometryEnum
 End Enum
 
 ''' <summary>
-''' Used in SolveMod.48.vb, where a tolerance type (AS_ToleranceUC: 0 absolute, 1 relative, 2 either,
+''' Used in SolveMod.JctVarLossAndSolutionControl.vb, where a tolerance type (AS_ToleranceUC: 0 absolute, 1 relative, 2 either,
 ''' 3 both) unequal to ValueInSystemUnits takes the absolute value and one unequal to NotUsed the
 ''' relative value: 1 needs no absolute value, 0 no relative one.
 ''' </summary>
@@ -2325,43 +2325,43 @@ Public Enum eToleranceType
     NotUsed = 0
 End Enum
 
-''' <summary>Used in ModelData_Mod.6.vb.</summary>
+''' <summary>Used in ModelData_Mod.FillMDGSC.vb.</summary>
 Public Enum eGSCGoalObject
     eGroupMaxMin
     eGroupSum
     ePipe
 End Enum
 
-''' <summary>Used in CurveFit_Form.29.vb, Junction_Mod.8.vb, Optimization_Mod.13.vb.</summary>
+''' <summary>Used in CurveFit_Form.FluidTransferAndRefDensity.vb, Junction_Mod.CommonDataTransfer.vb, Optimization_Mod.OptParametersAndPipeCosts.vb.</summary>
 Public Enum UnitsEnum
     unitsCubicFeet
     unitsSquareFoot
     unitsLb
     unitsDollar
-    unitsArea = 1 ' unit family index (Units_Mod.9.vb)
+    unitsArea = 1 ' unit family index (Units_Mod.UnitArraySetup.vb)
     unitsLength = 0
     unitsTemperature = 7
     unitsPressure = 6
 End Enum
 
-''' <summary>Used in SOLVMOD2.15.vb.</summary>
+''' <summary>Used in SOLVMOD2.MixtureJctEnthalpies.vb.</summary>
 Public Enum SolverLegType
     PRV_JS
 End Enum
 
-''' <summary>Used in ASME97Steam_Mod.3.vb, ASME97Steam_Mod.4.vb, ASME97Steam_Mod.5.vb and 4 more.</summary>
+''' <summary>Used in ASME97Steam_Mod.PropertyCalculation.vb, ASME97Steam_Mod.RegionFromPressure.vb, ASME97Steam_Mod.RegionFromTemperature.vb and 4 more.</summary>
 Public Enum PropertyType
     iHeat
     iThermalCond
     iDensity
 End Enum
 
-''' <summary>Used in Scenario.10.vb.</summary>
+''' <summary>Used in Scenario.ResetAsChildOf.vb.</summary>
 Public Enum PropertiesType
     ' The section numbers each reader passes to SendDataToReadMod: BuildSettings 0,
     ' BuildOutputDataAndJctDeltas 1, BuildSysProps_Arrow 2, BuildOptCtrl 4,
     ' BuildTransientControlData 5, BuildDBConnects -1, BuildVRControl -2, BuildGSCCtrl -3,
-    ' BuildCostSettings -4, the Excel export items -5 (Scenario.22.vb:450).
+    ' BuildCostSettings -4, the Excel export items -5 (Scenario.GroupManagerAndReportStrings.vb:450).
     sysprop = 2
     settings = 0
     output = 1
@@ -2374,7 +2374,7 @@ Public Enum PropertiesType
     ExcelExportApply = -5
 End Enum
 
-''' <summary>Used in PrimaryWindowTools.4.vb.</summary>
+''' <summary>Used in PrimaryWindowTools.ColorMenusAndGraphLinks.vb.</summary>
 Public Enum PipeTransSpecialOptions
     SpecialOptionAlways
     SpecialOptionCavPercentLength
@@ -2388,7 +2388,7 @@ Public Enum PipeTransSpecialOptions
     SpecialOptionIntegratedMagnitudeFDParameters
 End Enum
 
-''' <summary>Used in Pump.6.vb.</summary>
+''' <summary>Used in Pump.TransientTextAndConsistency.vb.</summary>
 Public Enum ParameterTypesEnum
     ParameterTypeSpeed
     ParameterTypeFlowVol
@@ -2408,7 +2408,7 @@ Public Enum ParameterTypeEnum
     ParameterAbsoluteTime
 End Enum
 
-''' <summary>Used in OutputControl_Form.10.vb.</summary>
+''' <summary>Used in OutputControl_Form.FormLoadAndOptionBoxes.vb.</summary>
 Public Enum OutputButtonIconEnum
     rei_PipeIcon
     rei_JctIcon
@@ -2425,7 +2425,7 @@ End Enum
 ''' <summary>Used in ValveInstance.vb.</summary>
 Public Enum MinorLossBaseAreaEnum
     ' A junction's BaseAreaType codes (GlobalDeclarations.BaseAreaTypeEnum, as the base-area lists
-    ' write them and Valve_Form.19.vb reads them): 0 upstream pipe, 1 downstream pipe, 2 user area,
+    ' write them and Valve_Form.CharacteristicGraphs.vb reads them): 0 upstream pipe, 1 downstream pipe, 2 user area,
     ' 3 user diameter, 4 and 5 their reduced areas; the attached pipe is PipeNumber(1), the other
     ' PipeNumber(2).
     mlbUser = 2
@@ -2436,10 +2436,10 @@ Public Enum MinorLossBaseAreaEnum
     mlbMaxReducedArea = 5
 End Enum
 
-''' <summary>Used in ModelData_Mod.8.vb.</summary>
+''' <summary>Used in ModelData_Mod.BillOfMaterialsJctInfo.vb.</summary>
 Public Enum Jcteq
-    ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331): JunctionTypeEnum's numbers,
-    ' each loop reading its own junction list (JctTeeWye for the tee, ModelData_Mod.8.vb:486-487).
+    ' NumberOfComponentTypes is indexed by junction type (SolveMod.ViewResults.vb:329-331): JunctionTypeEnum's numbers,
+    ' each loop reading its own junction list (JctTeeWye for the tee, ModelData_Mod.BillOfMaterialsJctInfo.vb:486-487).
     gencomp_JType = 20
     hexexchgr_JType = 15
     orifice_JType = 12
@@ -2452,7 +2452,7 @@ Public Enum Jcteq
     venturi_JType = 13
 End Enum
 
-''' <summary>Used in Bend_Form.4.vb.</summary>
+''' <summary>Used in Bend_Form.LoadElbowData.vb.</summary>
 Public Enum JctModelTypeElbowEnum
     JctModelSmoothElbow
     JctModelStandardElbow
@@ -2472,7 +2472,7 @@ Public Enum FluidIndVarEnum
     fluidIndVarSolids
 End Enum
 
-''' <summary>Used in Valve.10.vb.</summary>
+''' <summary>Used in Valve.LossFactorAndMultipliers.vb.</summary>
 Public Enum BaseArea_Types
     Bases_Reduced_Other
     Bases_Expanded_Other
@@ -2480,7 +2480,7 @@ Public Enum BaseArea_Types
     Bases_Expanded
 End Enum
 
-''' <summary>Used in ExcelExportManager.5.vb.</summary>
+''' <summary>Used in ExcelExportManager.ProcessExportItem.vb.</summary>
 Public Enum exportTypesEnum
     exportTransposedTable
     exportSeriesColumn
@@ -2488,10 +2488,10 @@ Public Enum exportTypesEnum
     exportDataTable
 End Enum
 
-''' <summary>Used in SOLVMOD2.26.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressorDP.vb.</summary>
 Public Enum enumProgramFluid
-    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard, 2 and 3 Chempak, 4 steam, 6
-    ' REFPROP), by the routines each branch of SOLVMOD2.26.vb calls; CHEMLIB is paired with AFT
+    ' SystemData.DatabaseSource codes (SOLVMOD2.SprayJctAndSaturationTemp.vb: 1 standard, 2 and 3 Chempak, 4 steam, 6
+    ' REFPROP), by the routines each branch of SOLVMOD2.CompressorDP.vb calls; CHEMLIB is paired with AFT
     ' for the Chempak concentrations as 3 is with 2.
     APP_FLUID_USER = 1
     APP_FLUID_AFT = 2
@@ -2500,22 +2500,22 @@ Public Enum enumProgramFluid
     APP_FLUID_CHEMLIB = 3
 End Enum
 
-''' <summary>Used in Output_Mod.7.vb, SolveMod.48.vb.</summary>
+''' <summary>Used in Output_Mod.GeneralSolutionControlInfo.vb, SolveMod.JctVarLossAndSolutionControl.vb.</summary>
 Public Enum eSolutionMethod
-    ' SolutionData.SolutionMethod's codes as ComponentData.15.vb:124-131 names them.
+    ' SolutionData.SolutionMethod's codes as ComponentData.SolutionInfo.vb:124-131 names them.
     MACH_NO_MARCH_SOLUTION = 2
     LENGTH_MARCH_SOLUTION = 3
     MACH_NO_MARCH_LENGTH_LIMIT_SOLUTION = 4
     LENGTH_MARCH_MACH_NO_LIMIT_SOLUTION = 5
     LUMPED_ADIABATIC_SOLUTION = 6
     LUMPED_ISOTHERMAL_SOLUTION = 7
-    ' The two lumped methods (SolveMod.48.vb:236); the one that needs the isothermal temperature
-    ' (set only for method 7, AS_SolutionMethodUC.4.vb:128) is 7.
+    ' The two lumped methods (SolveMod.JctVarLossAndSolutionControl.vb:236); the one that needs the isothermal temperature
+    ' (set only for method 7, AS_SolutionMethodUC.TransferSolutionData.vb:128) is 7.
     constant_density = 7
     isenthalpic = 6
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb, SOLVMOD2.27.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb, SOLVMOD2.ChempakSetupAndOrificeArea.vb.</summary>
 Public Enum eJctType
     jcConstantPressure = 4 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (langBC reads JFlowKnown, langValve JValve, langJPump JPump; langClosed = DEAD_END)
     langValve = 8
@@ -2524,7 +2524,7 @@ Public Enum eJctType
     langJPump = 17
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum ValveLossDataType
     LossVsCv
     LossVsCurve
@@ -2533,18 +2533,18 @@ Public Enum ValveLossDataType
     LossByKvalue
 End Enum
 
-''' <summary>Used in SolveMod.90.vb.</summary>
+''' <summary>Used in SolveMod.PressureLimitsAndIsolatedRefs.vb.</summary>
 Public Enum SolutionStatusEnum
-    PipeIsBad = 8 ' SolutionStatus 0 solved, 8 a closed leg with no pressures, set on its pipes and junction (SolveMod.63.vb:444-614; SolveMod.36.vb:444-486)
+    PipeIsBad = 8 ' SolutionStatus 0 solved, 8 a closed leg with no pressures, set on its pipes and junction (SolveMod.LegStatusAndTempRange.vb:444-614; SolveMod.InOutJctPressAndTemp.vb:444-486)
     BeforeSecondJctSolved = 1 ' Guessed
     SecondJctSolved = 2 ' Guessed
     JctIsBad = 8
 End Enum
 
-''' <summary>Used in GSCGoal.vb, SolveMod.78.vb.</summary>
+''' <summary>Used in GSCGoal.vb, SolveMod.TransientUpdate.vb.</summary>
 Public Enum PumpControlTypeEnum
     ' The pump's ControlType, PumpCtrlTypeEnum's 0-6 (0 none: the speed runs, 1 volume flow, 2 mass flow,
-    ' 3/4 discharge, 5/6 suction), in the order SolveMod.86.vb:362-443 (diaPumpCtrl) takes them.
+    ' 3/4 discharge, 5/6 suction), in the order SolveMod.DesignVariableUpdates.vb:362-443 (diaPumpCtrl) takes them.
     ConstantFlow = 0
     SpeedControl = 0
     FlowControl
@@ -2555,7 +2555,7 @@ Public Enum PumpControlTypeEnum
     DiffPressureAtShaftControl
 End Enum
 
-''' <summary>Used in GraphData_Form.15.vb.</summary>
+''' <summary>Used in GraphData_Form.ControlValveDataAndGraphTypes.vb.</summary>
 Public Enum PressureParameter
     HeadFriction
     HeadTotal
@@ -2567,7 +2567,7 @@ Public Enum PressureParameter
     Tau
 End Enum
 
-''' <summary>Used in RENVEVIAGraphFunctions.vb, SolveMod.39.vb.</summary>
+''' <summary>Used in AFTGraphFunctions.GraphDataFromInstruction.vb, SolveMod.FluidOutputVars.vb.</summary>
 Public Enum PipeOutputTypeEnum
     PipeOutputType_ConcentrationMassBased
     PipeOutputType_ConcentrationMoleBased
@@ -2579,7 +2579,7 @@ Public Enum PipeOutputTypeEnum
     pipeAllNodes
 End Enum
 
-''' <summary>Used in ControlValve.10.vb.</summary>
+''' <summary>Used in ControlValve.ListItemsAndDataConsistency.vb.</summary>
 Public Enum JctSelfCntedValveEnum
     JCT_CV_FULL_RANGE
     JCT_CV_OTV_CONST_DP
@@ -2587,7 +2587,7 @@ Public Enum JctSelfCntedValveEnum
     JCT_CV_CONST_DP
 End Enum
 
-''' <summary>Used in HeatExchanger.11.vb.</summary>
+''' <summary>Used in HeatExchanger.JctPropertiesOK.vb.</summary>
 Public Enum HexTypeEnum
     DesignBasisHeatRate
     DischargeTemperature
@@ -2600,7 +2600,7 @@ Public Enum HexTypeEnum
     MaxEvapHeatRate
 End Enum
 
-''' <summary>Used in ExcelExportManager.9.vb.</summary>
+''' <summary>Used in ExcelExportManager.DesignReqExport.vb.</summary>
 Public Enum ExcelExportItemTypeEnum
     SourceParameterSingle
     SourceParameterList
@@ -2608,7 +2608,7 @@ Public Enum ExcelExportItemTypeEnum
     SourceParameterListAllOutputsList
 End Enum
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum ControlTime
     Time
     SingleEvent
@@ -2624,7 +2624,7 @@ Public Enum AutoSizeOptionEnum
     autosizeDisabled
 End Enum
 
-''' <summary>Used in TransEventManager_Form.vb, Valve_Form.11.vb.</summary>
+''' <summary>Used in TransEventManager_Form.vb, Valve_Form.LoadValveData.vb.</summary>
 Public Enum transEvent
     user_mulcon
     time_
@@ -2632,7 +2632,7 @@ Public Enum transEvent
     fld_fd
 End Enum
 
-''' <summary>Used in Pipe_Form.4.vb.</summary>
+''' <summary>Used in Pipe_Form.ExternalConvectionAndTabChecks.vb.</summary>
 Public Enum pipeHTResistanceEnum
     pipeHTBuried
     pipeHTSimple
@@ -2643,7 +2643,7 @@ Public Enum pipeHTResistanceEnum
     pipeHTUserAdded
 End Enum
 
-''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+''' <summary>Used in GlobalEdit_Pipe_Form.GridChangeEdit.vb.</summary>
 Public Enum geEDT_PipeHTFields
     gePipeHTMode
     gePipeHTInsulationLayerMode
@@ -2655,7 +2655,7 @@ Public Enum geEDT_PipeHTFields
     gePipeHTChangeMode
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum fgrYValues
     fgrPres1
     fgrPres2
@@ -2672,9 +2672,9 @@ Public Enum ecPumpTypeEnum
     FixedHeadRise = 3
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eOoperatingRegionSourceType
-    eUnDefined = -1 ' PORSourceType: -1 not specified, 0 user, 1-4 HI 9.6.3, 610 API 610 (Pump.10.vb:702-716; PumpConfig.vb:188)
+    eUnDefined = -1 ' PORSourceType: -1 not specified, 0 user, 1-4 HI 9.6.3, 610 API 610 (Pump.FillJctTypeMDGrid.vb:702-716; PumpConfig.vb:188)
     eUserSpecified = 0
     eHI963_ns_lt_4500
     eHI963_4500_lt_ns_lt_7000
@@ -2683,7 +2683,7 @@ Public Enum eOoperatingRegionSourceType
     eAPI610Operating = 610
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.TransientTransferAndFormEvents.vb.</summary>
 Public Enum XY_ValueEnum
     XY_YValue1
     XY_YValue2
@@ -2694,33 +2694,33 @@ Public Enum TypePopUpType
     datagridType
 End Enum
 
-''' <summary>Used in AssignedFlow_Form.6.vb.</summary>
+''' <summary>Used in AssignedFlow_Form.TransientAndDesignAlertEvents.vb.</summary>
 Public Enum Transient_Type
     DualSequential
     TimeBased
     SingleBased
 End Enum
 
-''' <summary>Used in CheckValve.2.vb.</summary>
+''' <summary>Used in CheckValve.SolverSetupAndGridCopy.vb.</summary>
 Public Enum TransientValveSeriesEnum
     TransOpenValveSeries
     TransCloseValveSeries
 End Enum
 
-''' <summary>Used in Pump.22.vb, SOLVMOD2.26.vb.</summary>
+''' <summary>Used in Pump.SolverDataAndCurveAdjust.vb, SOLVMOD2.CompressorDP.vb.</summary>
 Public Enum StagnationEnum
-    USE_STATIC = 1 ' the pump's Stagnation: 0 stagnation, 1 static pressure rise (Pump.17.vb:181-185; Pump.11.vb UserPropEditorPressureTypeName)
+    USE_STATIC = 1 ' the pump's Stagnation: 0 stagnation, 1 static pressure rise (Pump.FillJctTypePopUp.vb:181-185; Pump.MDParameterValue.vb UserPropEditorPressureTypeName)
     USE_STAGNATION = 0
     TotalTemp
 End Enum
 
-''' <summary>Used in PumpSuggestForm.3.vb.</summary>
+''' <summary>Used in PumpSuggestForm.SourceDBAndPumpArray.vb.</summary>
 Public Enum PumpCurveCalcTypeEnum
     CurveFitTypeParabolicPlusDirectHead
     CurveFitInterpolated
 End Enum
 
-''' <summary>Used in Pipe_Cls.25.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillPopUp.vb.</summary>
 Public Enum PipeOptimization
     ptpOptNone
     ptpOptimizeOnlyCost
@@ -2729,7 +2729,7 @@ Public Enum PipeOptimization
     ptpOptimizeCostNotInSizing
 End Enum
 
-''' <summary>Used in Optimization_Mod.7.vb.</summary>
+''' <summary>Used in Optimization_Mod.CheckModelSetupNonCritical.vb.</summary>
 Public Enum PipeConstraintTypeEnum
     GreaterThanFlowRate
     EqualToFlowRate
@@ -2739,13 +2739,13 @@ Public Enum PipeConstraintTypeEnum
     EqualToStaticPressure
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum OutputDirection
     inDirection
     outDirection
 End Enum
 
-''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
 Public Enum OpenCloseTypeConstants
     Snap
     Time
@@ -2761,7 +2761,7 @@ Public Enum JctPropertiesEnum
     jctpropValueDefined
 End Enum
 
-''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum JReliefValveOpeningClosingTypeEnum
     SnapAtSetpoint
     AtConstantRate
@@ -2769,7 +2769,7 @@ Public Enum JReliefValveOpeningClosingTypeEnum
     Never
 End Enum
 
-''' <summary>Used in Pipe_Form.9.vb.</summary>
+''' <summary>Used in Pipe_Form.ElevGridKeyDownAndLoad.vb.</summary>
 Public Enum HeatTransferValues
     nconstantflux
     nconstanttemp
@@ -2781,17 +2781,17 @@ Public Enum HeatTransferValues
     nconvectionspecifiedU
 End Enum
 
-''' <summary>Used in AFTAPIService.vb, Pipe_Cls.15.vb, RefProp.vb and 2 more.</summary>
+''' <summary>Used in AFTAPIService.vb, Pipe_Cls.MDParameterValue.vb, RefProp.vb and 2 more.</summary>
 Public Enum FluidTypeEnum
     ' Fluid.FluidType codes, as GlobalDeclarations.FluidTypeEnum: 0 user specified, 1 standard, 2
     ' and 3 Chempak (3 the mixture, Fluid_Mod.vb:510), 4 steam, 5 Bayer Liquor, 6 and 7 REFPROP
-    ' single and mixture (AS_Fluid_GasUC.5.vb lists; Fluid.vb:1265-1281 "2 To 3", "6 To 7
+    ' single and mixture (AS_Fluid_GasUC.FluidListsAndAliases.vb lists; Fluid.vb:1265-1281 "2 To 3", "6 To 7
     ' 'Refrigerant or Mix Refrigerant"). The code tests the two Chempak members only together.
     RefPropFluid_SINGLE = 6
     RefpropFluid_MIXTURE = 7
     Mixture_1 = 7 ' tested with RefpropFluid_MIXTURE for the same REFPROP mixture (RefProp.vb:1661)
     User = 0
-    Alias_Renamed = 0 ' a pipe's fluid type 0 with a name shows as an alias (Pipe_Cls.11.vb:257)
+    Alias_Renamed = 0 ' a pipe's fluid type 0 with a name shows as an alias (Pipe_Cls.FillMDGrid.vb:257)
     FluidTypeCHEMPAK_UserSupplied = 3
     FluidTypeCHEMPAK_Standard = 2
     FluidTypeNbsRefprop = 6
@@ -2800,7 +2800,7 @@ Public Enum FluidTypeEnum
     FluidTypeChempak = 2
 End Enum
 
-''' <summary>Used in Pump.10.vb.</summary>
+''' <summary>Used in Pump.FillJctTypeMDGrid.vb.</summary>
 Public Enum ComponentTransientCalcPaths
     SINCLAIR_POLYNOMIAL_CENTRIFUGAL_CORRECTIONFACTORS
     FOUR_QUADRANT_CORRECTIONFACTORS
@@ -2808,13 +2808,13 @@ Public Enum ComponentTransientCalcPaths
     STANDARD_PUMP_CURVE_CORRECTIONFACTORS
 End Enum
 
-''' <summary>Used in SolveMod.78.vb.</summary>
+''' <summary>Used in SolveMod.TransientUpdate.vb.</summary>
 Public Enum CheckValveStateEnum
     CheckValveOpen
     CheckValveClosed
 End Enum
 
-''' <summary>Used in SolveMod.57.vb.</summary>
+''' <summary>Used in SolveMod.UpdateFlowsAndPressures.vb.</summary>
 Public Enum BalanceEnum
     BalanceAbs
     BalanceRel
@@ -2822,7 +2822,7 @@ Public Enum BalanceEnum
     BalanceAbs_AND_Rel
 End Enum
 
-''' <summary>Used in Junction_Mod.2.vb.</summary>
+''' <summary>Used in Junction_Mod.CostInfoAndEventText.vb.</summary>
 Public Enum optStateTypeEnum
     optStateTypeControlling
     optStateTypeLostControlOpen
@@ -2833,7 +2833,7 @@ Public Enum optStateTypeEnum
     optStateTypeClosing
 End Enum
 
-''' <summary>Used in SolveMod.49.vb.</summary>
+''' <summary>Used in SolveMod.IterativeSolver.vb.</summary>
 Public Enum liComponentTypeNumber
     aSprayJunction
     aReliefValve
@@ -2848,7 +2848,7 @@ Public Enum iChangeType
     jctablchgAbruptChange
 End Enum
 
-''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+''' <summary>Used in GlobalEdit_Pipe_Form.GridChangeEdit.vb.</summary>
 Public Enum geConductivityInputSource
     Library_Input
     User_Input
@@ -2863,14 +2863,14 @@ Public Enum eventparamTypeEnum
     eventparamInteger
 End Enum
 
-''' <summary>Used in Output_Mod.7.vb.</summary>
+''' <summary>Used in Output_Mod.GeneralSolutionControlInfo.vb.</summary>
 Public Enum eUnitTypes
     eLENGTH = 0
     eTEMPERATURE = 7
     eCONCENTRATION = 100
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.4.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.MaterialSizeAndFriction.vb.</summary>
 Public Enum eSpecWinField
     SpecWinRedrawAll
     SpecWinRedrawImages
@@ -2878,7 +2878,7 @@ Public Enum eSpecWinField
     SpecWinRedrawGrids
 End Enum
 
-''' <summary>Used in SolveMod.86.vb.</summary>
+''' <summary>Used in SolveMod.DesignVariableUpdates.vb.</summary>
 Public Enum diaPumpCtrl
     Speed
     FlowVol
@@ -2889,11 +2889,11 @@ Public Enum diaPumpCtrl
     Spd_Q_Psi
 End Enum
 
-''' <summary>Used in ModelDiagnostics_Form.vb, Pipe_Form.4.vb, Pump_Form.20.vb and 1 more.</summary>
+''' <summary>Used in ModelDiagnostics_Form.vb, Pipe_Form.ExternalConvectionAndTabChecks.vb, Pump_Form.FourQuadrantAndStartup.vb and 1 more.</summary>
 Public Enum VariablePropertiesEnum
     ' SystemData.VariableProperties, the codes of fluidVariablePropertiesEnum: 0 constant
-    ' (Pipe_Cls.23.vb:144), 1 variable, where the density comes from the upstream pipe
-    ' (Pipe_Cls.23.vb:160, Pump.23.vb:526), 2 and 3 heat transfer with one or several fluids.
+    ' (Pipe_Cls.IsPipeDefined.vb:144), 1 variable, where the density comes from the upstream pipe
+    ' (Pipe_Cls.IsPipeDefined.vb:160, Pump.TakeoffAndRotatingInertia.vb:526), 2 and 3 heat transfer with one or several fluids.
     PropertiesConstant = 0
     PropertiesFunctionPT = 1 ' tested with FunctionH for "variable fluid properties"; which is 1 is not shown
     PropertiesFunctionH = 2
@@ -2901,10 +2901,10 @@ Public Enum VariablePropertiesEnum
     PropertiesVariable = 1
 End Enum
 
-''' <summary>Used in ComponentData.18.vb, HeatExchanger.11.vb, HeatExchanger.2.vb and 16 more.</summary>
+''' <summary>Used in ComponentData.EnumsAndStructures.vb, HeatExchanger.JctPropertiesOK.vb, HeatExchanger.CopyJctTypeDataFromGrid.vb and 16 more.</summary>
 Public Enum RoughnessType
     General
-    Darcy = 0 ' = MatLibArrow11.MatLib.RoughnessType (same .RoughnessType Select in Optimization_Mod.16.vb)
+    Darcy = 0 ' = MatLibArrow11.MatLib.RoughnessType (same .RoughnessType Select in Optimization_Mod.SetupDesignVariables.vb)
     Hazen = 10
     manning = 1
     SIE
@@ -2912,7 +2912,7 @@ Public Enum RoughnessType
     BlasiusCF
 End Enum
 
-''' <summary>Used in SolveMod.28.vb, SolveMod.78.vb.</summary>
+''' <summary>Used in SolveMod.KFactorsAndKnownFlows.vb, SolveMod.TransientUpdate.vb.</summary>
 Public Enum ReliefValveTypeEnum
     rlfvlvtypeDischargeAtmosphere
     rlfvlvtypeConnection
@@ -2932,7 +2932,7 @@ Public Enum PumpControlType
     typePumpControlNonSuctionLimitedOption
 End Enum
 
-''' <summary>Used in Optimization_Mod.13.vb, SizingObjective_UC.2.vb, SolveMod.76.vb.</summary>
+''' <summary>Used in Optimization_Mod.OptParametersAndPipeCosts.vb, SizingObjective_UC.CostGridAndSizingOptions.vb, SolveMod.OptDebugAndArchiveRead.vb.</summary>
 Public Enum OptimizeLevelEnum
     optoptZero
     OLCostOnly = 0 ' OptimizeLevel as stored (optlevelEnum): 0 no sizing, 2 cost report only, 4 continuous, 5 discrete
@@ -2942,14 +2942,14 @@ Public Enum OptimizeLevelEnum
     SizeDiscrete = 4 ' sizing from candidate sets' discrete sizes, levels 4 and 5: GetClosestDiscretePipe and CheckForPipeCosts read the sizes' unique pipes from level 4 up; WriteOptDebug's size table is level 5 within it
 End Enum
 
-''' <summary>Used in Pump.17.vb.</summary>
+''' <summary>Used in Pump.FillJctTypePopUp.vb.</summary>
 Public Enum OptimizationFlagEnum
     SizeOnly
     Cost
     OptimizeSize
 End Enum
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum LossType_CvKv
     None
     Cv
@@ -2957,14 +2957,14 @@ Public Enum LossType_CvKv
     K
 End Enum
 
-''' <summary>Used in SolveMod.84.vb, Valve_Cls.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb, Valve_Cls.vb.</summary>
 Public Enum JctSpecialConditionEnum
     JctSpecialConditionNone = 0 ' SpecialCondition codes (SpecCondEnum): 0 none, 1 closed, 2 open
     jctSPECOpenCheckValve = 2
     jctSPECnone = 0
 End Enum
 
-''' <summary>Used in SolveMod.29.vb.</summary>
+''' <summary>Used in SolveMod.TeeLossAndFVector.vb.</summary>
 Public Enum JctDeltasEnum
     EnthDiff
     PressureDiff
@@ -2975,7 +2975,7 @@ Public Enum JctDeltasEnum
     Alpha
 End Enum
 
-''' <summary>Used in StartupControl_Form.7.vb.</summary>
+''' <summary>Used in StartupControl_Form.RecentFilesAndLinks.vb.</summary>
 Public Enum FluidDatabaseTypeEnum
     fluiddbRENVEVIA
     fluiddbChempak
@@ -2986,7 +2986,7 @@ Public Enum FluidDatabaseTypeEnum
     fluiddbRK
 End Enum
 
-''' <summary>Used in MDI_Form.22.vb.</summary>
+''' <summary>Used in MDI_Form.SearchAndToolEvents.vb.</summary>
 Public Enum FANSModeEnum
     Liquids_Mode
     Natural_Gas_Mode
@@ -2995,11 +2995,11 @@ Public Enum FANSModeEnum
     WholeObject_Mode
 End Enum
 
-''' <summary>Used in SOLVMOD2.35.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipeInternalVarsAndSoundPower.vb.</summary>
 Public Enum DatabaseSources
     ' SystemData.DatabaseSource codes by what each branch does: project and COOLprop set the
     ' Chempak concentrations (2 and 3), UDF the REFPROP STP conditions (6); the internal library
-    ' (1) and the steam tables (4) use every pure fluid, the sources SOLVMOD2.8.vb:56-62 checks.
+    ' (1) and the steam tables (4) use every pure fluid, the sources SOLVMOD2.SaturationAndSeparatorChecks.vb:56-62 checks.
     projectDatabase = 2
     UDF = 6
     internalDatabase = 1
@@ -3007,18 +3007,18 @@ Public Enum DatabaseSources
     COOLprop = 3
 End Enum
 
-''' <summary>Used in AFTGraphFunctions.3.vb.</summary>
+''' <summary>Used in AFTGraphFunctions.GraphMainAndAxesTitles.vb.</summary>
 Public Enum ChartsAppTypeEnum
     Fathom
     GasNetworks
 End Enum
 
-''' <summary>Used in ControlValve_Form.3.vb, JoinManager.vb, Optimization_Mod.9.vb and 5 more.</summary>
+''' <summary>Used in ControlValve_Form.LayoutAndTransientTransfer.vb, JoinManager.vb, Optimization_Mod.DBSourcesAndValidity.vb and 5 more.</summary>
 Public Enum specialConditionEnum
     ' Pipe and junction SpecialCondition (and SpecialConditionSolver) codes, SpecCondEnum's: 0 none,
-    ' 1 closed, 2 open (the model data text "None"/"Closed"/"Open", Pipe_Cls.15.vb:90-96; the
-    ' pump's "Off With No Flow"/"Off With Flow Through", Pump.17.vb:45-55; the closed symbol,
-    ' Optimization_Mod.9.vb:136-251; SolveMod.78.vb: solver condition 1 is a closed period).
+    ' 1 closed, 2 open (the model data text "None"/"Closed"/"Open", Pipe_Cls.MDParameterValue.vb:90-96; the
+    ' pump's "Off With No Flow"/"Off With Flow Through", Pump.FillJctTypePopUp.vb:45-55; the closed symbol,
+    ' Optimization_Mod.DBSourcesAndValidity.vb:136-251; SolveMod.TransientUpdate.vb: solver condition 1 is a closed period).
     Normal = 0
     Closed = 1
     Open_Renamed = 2
@@ -3034,7 +3034,7 @@ Public Enum specialConditionEnum
     DisconnectedJunction = 3
     specialConditionLinestart = 10
     specialConditionFailingPressureBoundary = 11
-    ' The relief valve's list (ReliefValve.12.vb:164-166): 0 none, 2 failed open, 5 ignore; 1 closed.
+    ' The relief valve's list (ReliefValve.RateAndDataConsistency.vb:164-166): 0 none, 2 failed open, 5 ignore; 1 closed.
     specialConditionNone = 0
     specialConditionFailedClosed = 1
     specialConditionFailedOpen = 2
@@ -3044,11 +3044,11 @@ Public Enum specialConditionEnum
     SpecialConditionXTSPRV = 18
 End Enum
 
-''' <summary>Used in Bend_Form.2.vb, GeneralComponent_Form_PART6.vb, Optimization_Mod.5.vb and 1 more.</summary>
+''' <summary>Used in Bend_Form.CommonJunctionFormInterface.vb, GeneralComponent_Form.CommonInterfaceAndArrange.vb, Optimization_Mod.CheckModelSetup.vb and 1 more.</summary>
 Public Enum optimizeflagEnum
     optFixed
     optLinked
-    ' A junction's cost option: 0 not included, 2 cost report only, 3 all (Orifice_Form.4.vb:53-60; optlevelEnum).
+    ' A junction's cost option: 0 not included, 2 cost report only, 3 all (Orifice_Form.ConstantsAndLossGridEdits.vb:53-60; optlevelEnum).
     JctDoNotIncludeCost = 0
     JctJustReportCost = 2
     JctIncludeSizingAndCost = 3
@@ -3060,7 +3060,7 @@ Public Enum optimizeflagEnum
     optimizeAll = 3
 End Enum
 
-''' <summary>Used in Bookmark.vb, DBCreate_Cost_Form.7.vb, DiagramTreeNodeDetailItem.vb and 1 more.</summary>
+''' <summary>Used in Bookmark.vb, DBCreate_Cost_Form.CostListsAndUpdates.vb, DiagramTreeNodeDetailItem.vb and 1 more.</summary>
 Public Enum ObjTypeEnum
     JctTag
     PipeTag
@@ -3073,14 +3073,14 @@ Public Enum ObjTypeEnum
     jcttypePump
 End Enum
 
-''' <summary>Used in CheckValve.7.vb, HeatExchanger.9.vb.</summary>
+''' <summary>Used in CheckValve.JctTypeDataParsing.vb, HeatExchanger.InitAndBuildJctTypeData.vb.</summary>
 Public Enum pressureEnum
     HeadLoss
     notDefined
     gaugePressureType
 End Enum
 
-''' <summary>Used in Junction_Mod.2.vb.</summary>
+''' <summary>Used in Junction_Mod.CostInfoAndEventText.vb.</summary>
 Public Enum optOperatorTypeEnum
     optOperatorTypeGreaterThan
     optOperatorTypeGreaterThanOrEqual
@@ -3096,7 +3096,7 @@ Public Enum optMatDBTypeEnum
     optMatDBTypeSTP
 End Enum
 
-''' <summary>Used in Optimization_Mod.9.vb.</summary>
+''' <summary>Used in Optimization_Mod.DBSourcesAndValidity.vb.</summary>
 Public Enum optLEVELSEnum
     optLEVELNone
     optLEVELdependent
@@ -3106,25 +3106,25 @@ Public Enum optLEVELSEnum
     optLEVELdiscrete
 End Enum
 
-''' <summary>Used in SolveMod.51.vb.</summary>
+''' <summary>Used in SolveMod.SpecialJctStatus.vb.</summary>
 Public Enum jValveStateEnum
     ' A relief valve's ValveState (GetJctState: jctstatusEnum 0 open, 1 closed; reliefvalveOpenCloseEnum).
-    jValveStateOpening = 1 ' SpecialJctStatus's "RV Opening" case follows ReliefValveStateChange, which reports an opening only from reliefvalveClosed (SolveMod.84.vb:478, 530)
-    jValveStateOpen = 0 ' jctstatusOpen; ReliefValve.9.vb:106 "valve is initially open" 0
+    jValveStateOpening = 1 ' SpecialJctStatus's "RV Opening" case follows ReliefValveStateChange, which reports an opening only from reliefvalveClosed (SolveMod.TimeRangesAndValveStateChecks.vb:478, 530)
+    jValveStateOpen = 0 ' jctstatusOpen; ReliefValve.JctTypeBuildAndPopUp.vb:106 "valve is initially open" 0
 End Enum
 
-''' <summary>Used in JunctionCommon.2.vb.</summary>
+''' <summary>Used in JunctionCommon.CopyDataFromGrid.vb.</summary>
 Public Enum geEnumShowOptions
     geJunctionNo
     geJunctionName
 End Enum
 
-''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+''' <summary>Used in GlobalEdit_Pipe_Form.GridChangeEdit.vb.</summary>
 Public Enum geCommon_TrueFalseList
     True_Enum
 End Enum
 
-''' <summary>Used in CurveFit_Form.12.vb.</summary>
+''' <summary>Used in CurveFit_Form.JctAndPumpDataTransfer.vb.</summary>
 Public Enum fluidPropertyIndependentVariableEnum
     PropPressure
     propDensity
@@ -3134,12 +3134,12 @@ Public Enum fluidPropertyIndependentVariableEnum
     PropConcentrationVol
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum fgrParamNo
     fgrParamXLength
 End Enum
 
-''' <summary>Used in ReliefValve_Form.16.vb.</summary>
+''' <summary>Used in ReliefValve_Form.RateLimitsAndDesignAlerts.vb.</summary>
 Public Enum enuBaseAreaType
     KeepAsIs
     Entrance
@@ -3149,7 +3149,7 @@ Public Enum enuBaseAreaType
     Diameter
 End Enum
 
-''' <summary>Used in Valve_Form.11.vb.</summary>
+''' <summary>Used in Valve_Form.LoadValveData.vb.</summary>
 Public Enum eTransientxSource
     Time
     JunctionEvent_1
@@ -3157,15 +3157,15 @@ Public Enum eTransientxSource
     JunctionEvent_3
 End Enum
 
-''' <summary>Used in SolveMod.48.vb.</summary>
+''' <summary>Used in SolveMod.JctVarLossAndSolutionControl.vb.</summary>
 Public Enum eTVIndex
-    VariableFlow = 4 ' PreferredUnits index = unit family; converted as ft3/s, lbm/s, pressure, Btu/lbm (SolveMod.48.vb)
+    VariableFlow = 4 ' PreferredUnits index = unit family; converted as ft3/s, lbm/s, pressure, Btu/lbm (SolveMod.JctVarLossAndSolutionControl.vb)
     PercentDesign = 5
     Pressure = 6
     CircuitEnthalpyTemperature = 21
 End Enum
 
-''' <summary>Used in Scenario.3.vb.</summary>
+''' <summary>Used in Scenario.BuildDBConnectsAndUDTs.vb.</summary>
 Public Enum eSizingOptimization
     SizingAccess
     Undefined
@@ -3190,20 +3190,20 @@ Public Enum eJctUse
     Use
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum eJctEvents
     jevSpeedcontrol
     jevSupplyTankLevel
     jevPressureMode
 End Enum
 
-''' <summary>Used in Tank.7.vb.</summary>
+''' <summary>Used in Tank.FillJctTypePopUp.vb.</summary>
 Public Enum eAppID
     RENVEVIA_ArrowNET
     RENVEVIA_Mercury
 End Enum
 
-''' <summary>Used in ReliefValve.2.vb.</summary>
+''' <summary>Used in ReliefValve.FillJctTypeGrid.vb.</summary>
 Public Enum baseareaTypeConstants
     baseareaPipeUpstream
     baseareaPipeDownstream
@@ -3213,7 +3213,7 @@ Public Enum baseareaTypeConstants
     baseareaPipeDownstreamReduced
 End Enum
 
-''' <summary>Used in CheckValve.vb, Valve.2.vb.</summary>
+''' <summary>Used in CheckValve.vb, Valve.FillJctTypeMDGrid.vb.</summary>
 Public Enum baseAreaEnum
     baseAreaUserUPStream
     baseAreaUserDnStream
@@ -3229,37 +3229,37 @@ Public Enum baseAreaEnum
     baseDownstreamPipeAreaRed
 End Enum
 
-''' <summary>Used in AssignedFlow_Form.4.vb.</summary>
+''' <summary>Used in AssignedFlow_Form.LoadFlowData.vb.</summary>
 Public Enum XPrefUnitSub_Mod
     FlowPrefUnit
 End Enum
 
-''' <summary>Used in ModelData_Mod.4.vb.</summary>
+''' <summary>Used in ModelData_Mod.GridTabsAndAddLoss.vb.</summary>
 Public Enum WindowsEnum
     OutputDataEntry
     ModelDataEntry
 End Enum
 
-''' <summary>Used in Pipe_Form.4.vb.</summary>
+''' <summary>Used in Pipe_Form.ExternalConvectionAndTabChecks.vb.</summary>
 Public Enum VariablesModeledEnum
     VariablesNotModeled
     VariablesModeled
 End Enum
 
-''' <summary>Used in ReliefValve.12.vb.</summary>
+''' <summary>Used in ReliefValve.RateAndDataConsistency.vb.</summary>
 Public Enum ValveTypeCs
     ValveType_Pilot
     ValveType_Modulate
 End Enum
 
-''' <summary>Used in ReliefValve_Form.9.vb.</summary>
+''' <summary>Used in ReliefValve_Form.GridHeadersAndNewJct.vb.</summary>
 Public Enum UnitsOfMeasureCategory
     Time = 24
     Cv = 31
     Kv = 40
 End Enum
 
-''' <summary>Used in Pipe_Cls.21.vb.</summary>
+''' <summary>Used in Pipe_Cls.UpdateLabel.vb.</summary>
 Public Enum UnitsNumberEnum
     unitsTemperature
     unitsTemp2
@@ -3269,26 +3269,26 @@ Public Enum UnitsNumberEnum
     unitsPD
 End Enum
 
-''' <summary>Used in Pipe_Form.5.vb.</summary>
+''' <summary>Used in Pipe_Form.ButtonsAndFrictionCombos.vb.</summary>
 Public Enum UnitParameter
     ufLength
     ufEquivalentLengthFctr
 End Enum
 
-''' <summary>Used in ReliefValve.12.vb.</summary>
+''' <summary>Used in ReliefValve.RateAndDataConsistency.vb.</summary>
 Public Enum TransientStateCs
     TransientState_Closing
     TransientState_Open
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum TransientEventConstants
     JunctionTank
     NodeTank
     JunctionFlowinByNode
 End Enum
 
-''' <summary>Used in SOLVMOD2.10.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressorCalcs.vb.</summary>
 Public Enum ThermalEffTypeEnum
     IsothermalInput
     PolytropicInput
@@ -3299,7 +3299,7 @@ Public Enum ThermalEffTypeEnum
     USER_SPECIFIED = 2
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum StartTransientOnEventConstants
     Time
     [Single]
@@ -3307,12 +3307,12 @@ Public Enum StartTransientOnEventConstants
     DualSequential
 End Enum
 
-''' <summary>Used in AS_SolutionMethodUC.4.vb, AS_SolutionMethodUC.6.vb, SOLVMOD2.24.vb and 2 more.</summary>
+''' <summary>Used in AS_SolutionMethodUC.TransferSolutionData.vb, AS_SolutionMethodUC.AdvancedParamsGrid.vb, SOLVMOD2.MachAndMarchFlowCalcs.vb and 2 more.</summary>
 Public Enum SolutionMethodEnum
-    ' 1 was the automatic path, now stored as lumped (AS_SolutionMethodUC.3.vb:269-272).
+    ' 1 was the automatic path, now stored as lumped (AS_SolutionMethodUC.LoadSolutionData.vb:269-272).
     SolutionMethod_SolveAutomatic = 1
-    ' Guessed: no stored method is linear (the files hold 2-7, FileIO_Mod.5.vb:469,
-    ' SCENARIO.4.vb:279, and 1), so these name none of the stored codes.
+    ' Guessed: no stored method is linear (the files hold 2-7, FileIO_Mod.GSCAndSolutionControlINI.vb:469,
+    ' Scenario.BuildSettings.vb:279, and 1), so these name none of the stored codes.
     LinearTheory = -1
     Linearized = -2
     ' Stored method codes (SolutionCtrlInfo.SolutionMethod): 2 Mach march, 3 length march, 4 Mach
@@ -3327,13 +3327,13 @@ Public Enum SolutionMethodEnum
     LNSrchOnAllFlows = 9 ' Guessed: no code shows this code (the number it had)
 End Enum
 
-''' <summary>Used in Pump_Form.21.vb.</summary>
+''' <summary>Used in Pump_Form.GridKeysAndRecipCompressor.vb.</summary>
 Public Enum RENVEVIAApplication
     Pump
     Compressor
 End Enum
 
-''' <summary>Used in Pump.6.vb.</summary>
+''' <summary>Used in Pump.TransientTextAndConsistency.vb.</summary>
 Public Enum PumpTransientMethods
     TransientCheck
     TransientCheckBidirectional
@@ -3343,13 +3343,13 @@ Public Enum PumpTransientMethods
     TransientIntegerTypeTripCheck
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum PumpCurveFitTypeEnum
-    Coefficients = 1 ' pump curve fits: 1 polynomial, 2 X-Y data (SolveMod.77.vb:126-132)
+    Coefficients = 1 ' pump curve fits: 1 polynomial, 2 X-Y data (SolveMod.JctLossData.vb:126-132)
     XYData = 2
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.TransientTransferAndFormEvents.vb.</summary>
 Public Enum PressJctEventTypeEnum
     PressJctTimeEvent
     PressJctSingleEvent
@@ -3357,19 +3357,19 @@ Public Enum PressJctEventTypeEnum
     PressJctDualSequentialEvent
 End Enum
 
-''' <summary>Used in Pump_Form.9.vb.</summary>
+''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
 Public Enum ParameterDex
-    Transient_Time = 24 ' unit family index (Units_Mod.9.vb)
+    Transient_Time = 24 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in Pipe_Form.4.vb.</summary>
+''' <summary>Used in Pipe_Form.ExternalConvectionAndTabChecks.vb.</summary>
 Public Enum OptimizeUserLockedEnum
     NotUserControlled
     UserLocked
     UserControlled
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum OptimizeEnumValue
     NoCalculation
     HGLCost
@@ -3377,7 +3377,7 @@ Public Enum OptimizeEnumValue
     HGLOptimization
 End Enum
 
-''' <summary>Used in Optimization_Mod.14.vb, SolveMod.76.vb.</summary>
+''' <summary>Used in Optimization_Mod.OptimizeContinuousAndDefaults.vb, SolveMod.OptDebugAndArchiveRead.vb.</summary>
 Public Enum OptimizationMethodEnum
     OptimizationMethodDOT
     OptimizationMethodMod_DOT
@@ -3387,22 +3387,22 @@ Public Enum OptimizationMethodEnum
     Penalty
 End Enum
 
-''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
+''' <summary>Used in Workspace_Layers_PipeJunction_UC.SettingsLoadSave.vb.</summary>
 Public Enum ObjectLayerLibrary
-    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.5.vb:138-186).
+    ' Layer rows' LayerObjectType: objtypesEnum's 1 junction, 2 pipe (ScenarioManager.LayersAndRecursiveWrites.vb:138-186).
     LayOBJ_Pipe = 2
     LayOBJ_Junction = 1
 End Enum
 
 ''' <summary>Used in AreaChange.frm.vb.</summary>
 Public Enum ObjOptimizeFlagEnum
-    ' The values Tank_Form.9.vb:258-264 stores in OptimizeFlag: 0 not included, 2 cost report only, 3 all.
+    ' The values Tank_Form.TransientHeadersAndArrangeForm.vb:258-264 stores in OptimizeFlag: 0 not included, 2 cost report only, 3 all.
     objoptimizeFlag_DoNotInclude = 0
     objoptimizeFlag_CostReportOnly = 2
     objoptimizeFlag_IncludeAll = 3
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.10.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.LoadHexData.vb.</summary>
 Public Enum LossMethod
     Undefined
     LossFromConstant
@@ -3411,7 +3411,7 @@ Public Enum LossMethod
     lossFromGeometry
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.3.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.ArrangeFormAndTubeData.vb.</summary>
 Public Enum JctBaseAreaTypesEnum
     bCustom
     bcurrentLarger
@@ -3431,7 +3431,7 @@ Public Enum JRoutputEnum
     VCoeffCurrent
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.4.vb, HeatExchanger_Form.9.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.MaterialSizeAndFriction.vb, HeatExchanger_Form.HighlightAndMSTLoad.vb.</summary>
 Public Enum FrictionTypeEnum
     Diameters
     Resistance
@@ -3441,26 +3441,26 @@ Public Enum FrictionTypeEnum
     Direct
 End Enum
 
-''' <summary>Used in SolveMod.67.vb.</summary>
+''' <summary>Used in SolveMod.GeneralFlowBalance.vb.</summary>
 Public Enum FlowModelEnum
     FlowModelSingleComponent
     FlowModelFrozen
 End Enum
 
-''' <summary>Used in FileIO_Mod.7.vb.</summary>
+''' <summary>Used in FileIO_Mod.GlobalPathSetup.vb.</summary>
 Public Enum FileSearchIndexEnum
     index8LocalAppData = 8 ' BuildFilePath RootPathType: 1 EXE directory, 8 application settings (CommonFiles.vb)
     index1AppPath = 1
 End Enum
 
-''' <summary>Used in Output_Mod.3.vb.</summary>
+''' <summary>Used in Output_Mod.SystemInfoAndOutputLayout.vb.</summary>
 Public Enum DisplayStatusEnum
     notShown
     shownNeedsValue
     shownTOTAL
 End Enum
 
-''' <summary>Used in Pump_Form.18.vb.</summary>
+''' <summary>Used in Pump_Form.PumpModelTabAndInertia.vb.</summary>
 Public Enum ControlEnum
     tpcControlHead
     tpcControlPressure
@@ -3470,14 +3470,14 @@ Public Enum ControlEnum
     tpcControlSuctionPressure
 End Enum
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum ConditionType
     ValveOpenPct
     ValveAreaPct
     ValveFlowPct
 End Enum
 
-''' <summary>Used in Venturi_Form.6.vb.</summary>
+''' <summary>Used in Venturi_Form.TransferVenturiData.vb.</summary>
 Public Enum CommonSheetUserBaseAreaTypesEnum
     uba_None
     uba_CalcFromArea
@@ -3487,24 +3487,24 @@ Public Enum CommonSheetUserBaseAreaTypesEnum
     uba_Diameter
 End Enum
 
-''' <summary>Used in MDI_Form.6.vb.</summary>
+''' <summary>Used in MDI_Form.ModeProperties.vb.</summary>
 Public Enum CheckListConstants
     CL_FluidProperties = 2 ' = ChecklistEnum.checkListSystemProperties (CheckList_Status index)
     CL_ProjectSettings = 3 ' = checkListDefinePipesJcts: set from Workspace_Mod.CheckAllDefined
     CL_TransientControls = 5 ' = checkListTransientControl
 End Enum
 
-''' <summary>Used in Pump.5.vb.</summary>
+''' <summary>Used in Pump.FillJctTypeGrid.vb.</summary>
 Public Enum CSTMTransient
     ABSOLUTETIME
     SINGLEEVENT
     PERIODICDUALEVENT
     SEQUANTIALDUALEVENT
-    None = 0 ' TransientSpecialCondition: 0 none, 1 ignore (AssignedPressure.vb:2050-2054); AbsoluteTime above is 0-3 (ControlValve_Form.3.vb:278-284)
+    None = 0 ' TransientSpecialCondition: 0 none, 1 ignore (AssignedPressure.vb:2050-2054); AbsoluteTime above is 0-3 (ControlValve_Form.LayoutAndTransientTransfer.vb:278-284)
     IgnoreData = 1
 End Enum
 
-''' <summary>Used in GraphList_Form.3.vb, MDI_Form.23.vb, Tank_Form.8.vb.</summary>
+''' <summary>Used in GraphList_Form.GroupAndGraphMenuItems.vb, MDI_Form.AutoSaveAndSpecialConditions.vb, Tank_Form.JctLoadAndDataTransfer.vb.</summary>
 Public Enum ApplicationEnum
     Fan_Application
     Aerodynamics
@@ -3514,19 +3514,19 @@ Public Enum ApplicationEnum
     DesignWater
 End Enum
 
-''' <summary>Used in Output_Mod.3.vb.</summary>
+''' <summary>Used in Output_Mod.SystemInfoAndOutputLayout.vb.</summary>
 Public Enum AccuracyEnum
     Standard
     High
 End Enum
 
-''' <summary>Used in SolveMod.38.vb, compared with OutputToPrinter/OutputToFile, which hold a check box's state (OutputControl_Form.11.vb; 1 in SolveMod.42.vb:1087).</summary>
+''' <summary>Used in SolveMod.LegFlowAndPressureQueries.vb, compared with OutputToPrinter/OutputToFile, which hold a check box's state (OutputControl_Form.LoadAndTransferOutputData.vb; 1 in SolveMod.RunSolver.vb:1087).</summary>
 Public Enum AFTOutput
     AFT_YES = 1
 End Enum
 
 ''' <summary>
-''' Used in Pipe_Cls.10.vb, Pipe_Cls.8.vb. The pipe Geometry codes of GeometryText (Pipe_Mod.vb) and
+''' Used in Pipe_Cls.MDSelectionAndInsulation.vb, Pipe_Cls.ChangePipeParams.vb. The pipe Geometry codes of GeometryText (Pipe_Mod.vb) and
 ''' PipeGeomEnum: 0 cylindrical pipe, 1 annulus (bore from two dimensions), 2 noncylindrical (area and
 ''' perimeter), 3 helical tube (coil), 4 rectangular duct.
 ''' </summary>
@@ -3542,20 +3542,20 @@ Public Enum pipeGeometries
     Annular = 1
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum reliefvalveOpenCloseEnum
     reliefvalveOpen
     reliefvalveClosed
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum ePositiveDisplacementFlowrateTypes
     eSteadyStateFlowrate
     ePeriodicFlowrate1_Simple
     ePeriodicFlowrate2
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum ePipeGeometry
     Circular
     Annular
@@ -3564,7 +3564,7 @@ Public Enum ePipeGeometry
     Duct
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.4.vb, SizingDesignRequirements_UC.10.vb.</summary>
+''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb, SizingDesignRequirements_UC.RenameAndCheckboxes.vb.</summary>
 Public Enum eModel
     Pump = 17
     ControlValve = 9
@@ -3578,7 +3578,7 @@ Public Enum eModel
     JUndefined = 102
 End Enum
 
-''' <summary>Used in Pipe_Cls.25.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillPopUp.vb.</summary>
 Public Enum eGeometryType
     gtCylinder
     gtConcentricPipes
@@ -3587,7 +3587,7 @@ Public Enum eGeometryType
     gtDuctRound
 End Enum
 
-''' <summary>Used in VisualReportControl_Form.9.vb.</summary>
+''' <summary>Used in VisualReportControl_Form.SelectionAndInputOutput.vb.</summary>
 Public Enum eDisplayType
     Input
     ComputedXTS
@@ -3595,7 +3595,7 @@ Public Enum eDisplayType
     Transient
 End Enum
 
-''' <summary>Used in Pump_Form.4.vb.</summary>
+''' <summary>Used in Pump_Form.ArrangeForm.vb.</summary>
 Public Enum cDISPLAY_UNITS
     Time = 24
     Length = 0
@@ -3604,7 +3604,7 @@ End Enum
 
 ''' <summary>Used in PrimaryWindowTools.vb.</summary>
 Public Enum WindowNameEnum
-    ' The primary windows as PrimaryWindowEnum and the layout lines number them (FileIO_Mod.6.vb:405-418:
+    ' The primary windows as PrimaryWindowEnum and the layout lines number them (FileIO_Mod.LayoutAndPrimaryINI.vb:405-418:
     ' 1 WS, 2 MD, 3 OP, 4 GR, 5 VR).
     Workspace = 1
     Input = 2
@@ -3613,14 +3613,14 @@ Public Enum WindowNameEnum
     Visual = 5
 End Enum
 
-''' <summary>Used in Venturi_Form.6.vb.</summary>
+''' <summary>Used in Venturi_Form.TransferVenturiData.vb.</summary>
 Public Enum VentoriLossMethodEnum
     lmVentCurveCoeff
     lmVentEnterKconstant
     lmVentLossMultiplier
 End Enum
 
-''' <summary>Used in Tank.2.vb.</summary>
+''' <summary>Used in Tank.EventPropertiesAndParamChange.vb.</summary>
 Public Enum VariableEnum
     Pressure
     Temperature
@@ -3628,7 +3628,7 @@ Public Enum VariableEnum
     Area
 End Enum
 
-''' <summary>Used in Optimization_Mod.7.vb, ReliefValve_Cls.vb.</summary>
+''' <summary>Used in Optimization_Mod.CheckModelSetupNonCritical.vb, ReliefValve_Cls.vb.</summary>
 Public Enum ValveTypeEnum
     FullOpen
     BackPressureRelief
@@ -3639,13 +3639,13 @@ Public Enum ValveTypeEnum
     Control_Valve = 4
 End Enum
 
-''' <summary>Used in ReliefValve.12.vb.</summary>
+''' <summary>Used in ReliefValve.RateAndDataConsistency.vb.</summary>
 Public Enum ValveClosingCs
     ValveClosing_Instant
     ValveClosing_User
 End Enum
 
-''' <summary>Used in JunctionCommon.3.vb.</summary>
+''' <summary>Used in JunctionCommon.FillEditGridAndCosts.vb.</summary>
 Public Enum UnitsConversionEnum
     unitsLength = 0
     unitsTime = 24
@@ -3653,19 +3653,19 @@ End Enum
 
 ''' <summary>Used in AssignedPressure.vb, AssignedPressure_Form.frm.vb.</summary>
 Public Enum UnitTypes
-    tim = 24 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
+    tim = 24 ' unit family index (Units_Mod.UnitArraySetup.vb: 24 Time, 17 Convection Coefficient)
     cTimeUnits = 24
 End Enum
 
-''' <summary>Used in Units_Mod.7.vb.</summary>
+''' <summary>Used in Units_Mod.UnitChecksAndComboLoading.vb.</summary>
 Public Enum UnitCurrentStatusEnum
-    ' The unit data's own statuses (Units_Mod.14.vb unitstatusEnum): the unit tables add every
+    ' The unit data's own statuses (Units_Mod.UnitEnumsAndCustomCSV.vb unitstatusEnum): the unit tables add every
     ' listed unit as unitstatusActive, and a unit not used in the model is an inactive one.
     UnitCurrentlyAvailable = unitstatusEnum.unitstatusActive
     UnitNotLoaded = unitstatusEnum.unitstatusInactive
 End Enum
 
-''' <summary>Used in SolveMod.27.vb.</summary>
+''' <summary>Used in SolveMod.JctAndPipePressureDrop.vb.</summary>
 Public Enum SpecialJctConditionEnum
     specialjctcondFullyClosed
     specialjctcondNone
@@ -3673,10 +3673,10 @@ Public Enum SpecialJctConditionEnum
     specialjctcondOpen
 End Enum
 
-''' <summary>Used in GraphData_Form.22.vb.</summary>
+''' <summary>Used in GraphData_Form.ProfileParameterOptions.vb.</summary>
 Public Enum SelectType
-    ' SelectList's codes (GraphData_Form.6.vb), as the other lists' buttons pass them
-    ' (GraphData_Form.24.vb): 0 All, 1 None, 2 Invert, 3 Workspace, 4 Special.
+    ' SelectList's codes (GraphData_Form.SelectionButtonsAndLegend.vb), as the other lists' buttons pass them
+    ' (GraphData_Form.SelectListsAndUnitCombos.vb): 0 All, 1 None, 2 Invert, 3 Workspace, 4 Special.
     pipe_SelectAll = 0
     pipe_SelectInvert = 2
     pipe_SelectNone = 1
@@ -3684,19 +3684,19 @@ Public Enum SelectType
     pipe_SelectWkspChecked = 3
 End Enum
 
-''' <summary>Used in ImpulseImport.8.vb.</summary>
+''' <summary>Used in ImpulseImport.ValvePumpBranch.vb.</summary>
 Public Enum ScenarioActionTypeEnum
     scenarioActionTypeCopyToScenario
     scenarioActionTypeCopyToParent
 End Enum
 
-''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
 Public Enum ReliefValveDataTypeConstants
     LinearData
     NonlinearData
 End Enum
 
-''' <summary>Used in Junction_Mod.12.vb, Pump.10.vb, Pump.11.vb and 17 more.</summary>
+''' <summary>Used in Junction_Mod.TypeTextsAndBleedPumps.vb, Pump.FillJctTypeMDGrid.vb, Pump.MDParameterValue.vb and 17 more.</summary>
 Public Enum PumpType
     FanPump
     Flow
@@ -3704,7 +3704,7 @@ Public Enum PumpType
     PumpTypeFan_Commercial
 End Enum
 
-''' <summary>Used in WorkspaceLayers_ColorMap_Form.4.vb.</summary>
+''' <summary>Used in WorkspaceLayers_ColorMap_Form.ColorMapParamList.vb.</summary>
 Public Enum PipeTransientOptions
     None
     Cavitation
@@ -3713,7 +3713,7 @@ Public Enum PipeTransientOptions
     QAVOL
 End Enum
 
-''' <summary>Used in Junction_Mod.8.vb.</summary>
+''' <summary>Used in Junction_Mod.CommonDataTransfer.vb.</summary>
 Public Enum PipeShapeEnum
     pipeCircular
     pipeAnnular
@@ -3722,7 +3722,7 @@ Public Enum PipeShapeEnum
     pipeUserInput
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.14.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.DetermineEndCell.vb.</summary>
 Public Enum OutputExportObject
     STEADY_STATE_RPT_OBJ_FORCE_SUM_PIPE_OUTPUT
     STEADY_STATE_RPT_OBJ_FORCE_SUM_MANIFOLD_OUTPUT
@@ -3731,26 +3731,26 @@ Public Enum OutputExportObject
     TRANS_RPT_OBJ_FORCE_SUM
 End Enum
 
-''' <summary>Used in Optimization_Mod.4.vb, SolveMod.76.vb.</summary>
+''' <summary>Used in Optimization_Mod.CalcAllCosts.vb, SolveMod.OptDebugAndArchiveRead.vb.</summary>
 Public Enum OptimizeStatusEnum
     Discrete
     optimizeStateBestFeasibleButNotOptimal
 End Enum
 
-''' <summary>Used in ModelData_Mod.8.vb.</summary>
+''' <summary>Used in ModelData_Mod.BillOfMaterialsJctInfo.vb.</summary>
 Public Enum LossTypeEnumerations
     GeneralElementEq
     OrificeEq
     ValveEq
 End Enum
 
-''' <summary>Used in ReliefValve.12.vb.</summary>
+''' <summary>Used in ReliefValve.RateAndDataConsistency.vb.</summary>
 Public Enum LossTypeCs
     LossType_Control
     LossType_OrificeArea
 End Enum
 
-''' <summary>Used in SolveMod.8.vb.</summary>
+''' <summary>Used in SolveMod.JctOutputVarsSpecial.vb.</summary>
 Public Enum JunctionOutputEnum
     joutEff
     joutSpecialCondition
@@ -3759,14 +3759,14 @@ Public Enum JunctionOutputEnum
     joutNRVNoExitAmount
 End Enum
 
-''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum JReliefValveTypeEnum
-    Internal_Valve = 1 ' the relief valve's ValveType (ReliefValve.5.vb:160-165)
+    Internal_Valve = 1 ' the relief valve's ValveType (ReliefValve.FillJctTypeMDGrid.vb:160-165)
     Exit_Valve = 2
     Inline_Exit_Valve = 3
 End Enum
 
-''' <summary>Used in SolveMod.35.vb.</summary>
+''' <summary>Used in SolveMod.HeatTransferCoefficients.vb.</summary>
 Public Enum HTCorrelationEnum
     ' Internal convection (HTResistance(1)): pipeIntConvectionEnum, 0 Dittus-Boelter, 1 Gnielinski; external
     ' (HTResistance(6)): pipeExtConvectionEnum, 0 forced, 1 free horizontal, 2 free vertical.
@@ -3777,16 +3777,16 @@ Public Enum HTCorrelationEnum
     ChurchillChu_Vertical = 2
 End Enum
 
-''' <summary>Used in Junction_Mod.13.vb.</summary>
+''' <summary>Used in Junction_Mod.ValveTablesAndInterfaces.vb.</summary>
 Public Enum GetCustomDisplayUnitEnum
-    CustomDisplayUnit_Length = 0 ' unit family index (Units_Mod.9.vb)
+    CustomDisplayUnit_Length = 0 ' unit family index (Units_Mod.UnitArraySetup.vb)
     CustomDisplayUnit_Pressure = 6
     CustomDisplayUnit_VolumeFlow = 4
     CustomDisplayUnit_MassFlow = 5
     CustomDisplayUnit_Velocity = 3
 End Enum
 
-''' <summary>Used in Pipe_Cls.5.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillEditGrid.vb.</summary>
 Public Enum GeomTypeEnum
     gtCYLINDER
     gtDOUBLE_PIPE
@@ -3795,7 +3795,7 @@ Public Enum GeomTypeEnum
     gtRECTDUCT
 End Enum
 
-''' <summary>Used in Pump.22.vb.</summary>
+''' <summary>Used in Pump.SolverDataAndCurveAdjust.vb.</summary>
 Public Enum GSCFlowDrvParamEnum
     gscOutput_PumpSpeed
     gscOutput_PumpFlow
@@ -3804,7 +3804,7 @@ Public Enum GSCFlowDrvParamEnum
     gscOutput_PumpControl
 End Enum
 
-''' <summary>Used in Pipe_Form.9.vb.</summary>
+''' <summary>Used in Pipe_Form.ElevGridKeyDownAndLoad.vb.</summary>
 Public Enum FrictionValues
     nUser_Specified
     nStandardFriction
@@ -3813,7 +3813,7 @@ Public Enum FrictionValues
     nNETOLINEUNSTEADY
 End Enum
 
-''' <summary>Used in FileIO_Mod.13.vb.</summary>
+''' <summary>Used in FileIO_Mod.RecentListsAndFlowSymbols.vb.</summary>
 Public Enum FluidTypes
     ' Fluid.FluidType: 2 Chempak, 3 Chempak mixture (Fluid_Mod.vb:510; fltLibraryCP_Fixed/_Multi); the three kinds
     ' kept off the recent list have no fluid type of their name: Guessed, numbered past 0-7.
@@ -3824,11 +3824,11 @@ Public Enum FluidTypes
     CPRealGasMix = 3
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.5.vb, AnalysisSetup_Form.9.vb, DBCustom_Mod.4.vb and 11 more.</summary>
+''' <summary>Used in AS_Fluid_GasUC.FluidListsAndAliases.vb, AnalysisSetup_Form.ModulesConfirmation.vb, DBCustom_Mod.DBFileNameAndMaterials.vb and 11 more.</summary>
 Public Enum FluidType
-    bayerSolutionOrMEC = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.5.vb:115)
+    bayerSolutionOrMEC = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.FluidListsAndAliases.vb:115)
     AFTFluid = 1 ' a new Fluid's type (Fluid.vb:1518), which DBManage_Fluid_Form.vb:94 takes on
-    ' SOLVMOD2.4.vb's pure-fluid case (one pure fluid, the project fluid 1 its property arrays
+    ' SOLVMOD2.SolverOnlyArraysSetup.vb's pure-fluid case (one pure fluid, the project fluid 1 its property arrays
     ' read) must take a standard-library fluid: SingleFluid is type 1.
     SingleFluid = 1
     ' Guessed from here on: no code shows which fluid types these are.
@@ -3840,7 +3840,7 @@ Public Enum FluidType
     FlowAssurance
 End Enum
 
-''' <summary>Used in SOLVMOD2.26.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressorDP.vb.</summary>
 Public Enum Flow_Group
     FLOW_VARIABLE
     FLOW_DEPENDENT
@@ -3849,7 +3849,7 @@ Public Enum Flow_Group
     FLOW_CLOSED
 End Enum
 
-''' <summary>Used in GraphData_Form.15.vb, GraphData_Form.24.vb.</summary>
+''' <summary>Used in GraphData_Form.ControlValveDataAndGraphTypes.vb, GraphData_Form.SelectListsAndUnitCombos.vb.</summary>
 Public Enum FlowParameter
     Mass
     Velocity
@@ -3857,7 +3857,7 @@ Public Enum FlowParameter
     EightVD
 End Enum
 
-''' <summary>Used in SOLVMOD2.27.vb.</summary>
+''' <summary>Used in SOLVMOD2.ChempakSetupAndOrificeArea.vb.</summary>
 Public Enum FlowGroupEnum
     VG
     DG
@@ -3866,19 +3866,19 @@ Public Enum FlowGroupEnum
     ClosedLeg
 End Enum
 
-''' <summary>Used in MDI_Form.17.vb.</summary>
+''' <summary>Used in MDI_Form.IsometricLayoutAndAlerts.vb.</summary>
 Public Enum DemoOptionEnum
     demooptionNone
     demooptionA
     demooptionFlipSiphon
 End Enum
 
-''' <summary>Used in Pump.14.vb.</summary>
+''' <summary>Used in Pump.ParseJctTypeData.vb.</summary>
 Public Enum ControlValueTypes
     NoControl
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.frm.vb, GraphData_Form.12.vb, HeatExchanger_Form.7.vb and 2 more.</summary>
+''' <summary>Used in AssignedPressure_Form.frm.vb, GraphData_Form.TransientAndXTSParameterLists.vb, HeatExchanger_Form.HeatExchangerTypeChange.vb and 2 more.</summary>
 Public Enum ComponentTypeEnum
     DB_Compressor = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (ControlValve is a LegType bound: value kept)
     DB_PumpCenTrifugal = 17
@@ -3887,14 +3887,14 @@ Public Enum ComponentTypeEnum
     HeatExchanger = 15
 End Enum
 
-''' <summary>Used in Spray.9.vb.</summary>
+''' <summary>Used in Spray.ScenarioDataAndDefaults.vb.</summary>
 Public Enum ApplicationIDEnum
     RENVEVIAModule
     EpanetModule
     SewerCADModule
 End Enum
 
-''' <summary>Used in ChangeUnits_Form.vb, ComponentData.8.vb, CurveFit_Form.30.vb and 10 more.</summary>
+''' <summary>Used in ChangeUnits_Form.vb, ComponentData.APIInputParameterData.vb, CurveFit_Form.OperatingRangeAndGridEvents.vb and 10 more.</summary>
 Public Enum UnitTypeENUM
     ' Unit families: the family constants of the same names (GlobalDeclarations.vb:774-818).
     UNITS_Length = 0
@@ -3940,7 +3940,7 @@ Public Enum UnitTypeENUM
     unittypeTemperature = 7
 End Enum
 
-''' <summary>Used in Pipe_Cls.27.vb.</summary>
+''' <summary>Used in Pipe_Cls.UnarchiveOptimizationOutput.vb.</summary>
 Public Enum sizingMethodEnum
     ContinuousSizing
     DiscreteSizing
@@ -3953,7 +3953,7 @@ Public Enum siMainIterPoint_Enum
     All
 End Enum
 
-''' <summary>Used in ScenarioManager.4.vb.</summary>
+''' <summary>Used in ScenarioManager.FileReading.vb.</summary>
 Public Enum pipeBasicTextData
     pipeBasicTextCompName
     pipeBasicTextCompNum
@@ -3961,32 +3961,32 @@ Public Enum pipeBasicTextData
     pipeBasicTextPipeSchedule
 End Enum
 
-''' <summary>Used in SolveMod.61.vb.</summary>
+''' <summary>Used in SolveMod.ForwardFlowAndResultChecks.vb.</summary>
 Public Enum outputVarTypeEnum
     JctOutputVarFlow
     JctTankOutputVarTankElevationFt
     JctOutputVarFlowIntoCheckValveFwdDirection
 End Enum
 
-''' <summary>Used in ReliefValve.2.vb.</summary>
+''' <summary>Used in ReliefValve.FillJctTypeGrid.vb.</summary>
 Public Enum lossdatatypeconstants
     losscurveoption
     losscurvefitoption
 End Enum
 
-''' <summary>Used in SolveMod.51.vb.</summary>
+''' <summary>Used in SolveMod.SpecialJctStatus.vb.</summary>
 Public Enum jControlIfExceededEnum
     jExceed
     jFall_Short
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum fgrTransientPage
     fgrFirstTransientPage
     fgrSecondTransientPage
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum fgrAbSolTrasient
     fgrAbsoluteTime
     fgrAbSingleEvent
@@ -3994,12 +3994,12 @@ Public Enum fgrAbSolTrasient
     fgrAbDualSequentialEvents
 End Enum
 
-''' <summary>Used in GraphData_Form.7.vb.</summary>
+''' <summary>Used in GraphData_Form.StartStopTimeCheck.vb.</summary>
 Public Enum eUnitsType
-    eTime = 24 ' unit family index (Units_Mod.9.vb)
+    eTime = 24 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eTransientSpecialConditionType
     SCUndefined = -1 ' TransientSpecialCondition: -1 N/A, 0 none, 1 ignore, 2 infinite pipe (AssignedPressure.vb:2050-2058)
     SCNone = 0
@@ -4007,7 +4007,7 @@ Public Enum eTransientSpecialConditionType
     SCInfinitePipe = 2
 End Enum
 
-''' <summary>Used in Output_Mod.7.vb.</summary>
+''' <summary>Used in Output_Mod.GeneralSolutionControlInfo.vb.</summary>
 Public Enum eTemperatureEnthalpyEnum
     TEMP_ENTHALPY_NO_BALANCE
     TEMP_ENTHALPY_RELATIVE
@@ -4015,13 +4015,13 @@ Public Enum eTemperatureEnthalpyEnum
     TEMP_ENTHALPY_RELATIVE_AND_BALANCE
 End Enum
 
-''' <summary>Used in SCENARIO.4.vb.</summary>
+''' <summary>Used in Scenario.BuildSettings.vb.</summary>
 Public Enum eSolutionMode
     Absolute
     Gauge
 End Enum
 
-''' <summary>Used in Output_Mod.7.vb.</summary>
+''' <summary>Used in Output_Mod.GeneralSolutionControlInfo.vb.</summary>
 Public Enum ePressureMethod
     PRES_NO_BALANCE
     PRES_RELATIVE
@@ -4029,7 +4029,7 @@ Public Enum ePressureMethod
     PRES_RELATIVE_AND_BALANCE
 End Enum
 
-''' <summary>Used in SolveMod.48.vb.</summary>
+''' <summary>Used in SolveMod.JctVarLossAndSolutionControl.vb.</summary>
 Public Enum eJunctionLoss
     Polynomial
     Coefficient
@@ -4037,12 +4037,12 @@ Public Enum eJunctionLoss
     KPipeScheme
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum eHeatTransferModel
     Algebraic
 End Enum
 
-''' <summary>Used in Output_Mod.7.vb.</summary>
+''' <summary>Used in Output_Mod.GeneralSolutionControlInfo.vb.</summary>
 Public Enum eFlowMethod
     FLOW_NO_BALANCE
     FLOW_RELATIVE
@@ -4050,14 +4050,14 @@ Public Enum eFlowMethod
     FLOW_RELATIVE_AND_BALANCE
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum eConvectionDataSource
     From_Database_Calculated
     User_Entered
     From_Library
 End Enum
 
-''' <summary>Used in Output_Mod.7.vb.</summary>
+''' <summary>Used in Output_Mod.GeneralSolutionControlInfo.vb.</summary>
 Public Enum eConcentrationEnum
     CONC_NO_BALANCE
     CONC_RELATIVE
@@ -4065,25 +4065,25 @@ Public Enum eConcentrationEnum
     CONC_RELATIVE_AND_BALANCE
 End Enum
 
-''' <summary>Used in SOLVMOD2.34.vb.</summary>
+''' <summary>Used in SOLVMOD2.TransientTankUpdate.vb.</summary>
 Public Enum dataTypes
     T_TANK_PRESSURE
     T_TANK_TEMPERATURE
 End Enum
 
-''' <summary>Used in CheckValve.2.vb.</summary>
+''' <summary>Used in CheckValve.SolverSetupAndGridCopy.vb.</summary>
 Public Enum checkvaluedpEnum
     constant
     uservalue
 End Enum
 
-''' <summary>Used in SOLVMOD2.7.vb.</summary>
+''' <summary>Used in SOLVMOD2.ConcentrationAndEnthalpyUpdates.vb.</summary>
 Public Enum acceleration
     accel_Gravity
     accel_Rotational
 End Enum
 
-''' <summary>Used in Optimization_Mod.18.vb.</summary>
+''' <summary>Used in Optimization_Mod.UpdateObjectiveAndVariables.vb.</summary>
 Public Enum ValveEnum
     FlowControlValve
     BackPressure
@@ -4091,20 +4091,20 @@ Public Enum ValveEnum
     PressureRelief
 End Enum
 
-''' <summary>Used in Units_Mod.8.vb.</summary>
+''' <summary>Used in Units_Mod.UnitConfigReading.vb.</summary>
 Public Enum UnitSystemConstants
     USCUSTOMARY
     NonMetric
     SI
 End Enum
 
-''' <summary>Used in HeatExchanger.11.vb.</summary>
+''' <summary>Used in HeatExchanger.JctPropertiesOK.vb.</summary>
 Public Enum UOMConstants
     ClockTime
     Multi_condition
 End Enum
 
-''' <summary>Used in FileIO_Mod.2.vb.</summary>
+''' <summary>Used in FileIO_Mod.BackupAndRecoveryFiles.vb.</summary>
 Public Enum TypeOfApp_Enum
     Fathom = 1 ' Select Case GetAppNumber(): = GlobalDeclarations.appNumbers (Triad by .Recv-XTR = appNumberXStream)
     Aro = 6
@@ -4112,14 +4112,14 @@ Public Enum TypeOfApp_Enum
     Triad = 20
 End Enum
 
-''' <summary>Used in Pump.14.vb.</summary>
+''' <summary>Used in Pump.ParseJctTypeData.vb.</summary>
 Public Enum TransientModelTypes
     Normal
     TwoE
     TwoE_TwoV
 End Enum
 
-''' <summary>Used in JunctionCommon.4.vb.</summary>
+''' <summary>Used in JunctionCommon.InitialSolverData.vb.</summary>
 Public Enum TransientInputTypeEnum
     TransientInputTypeConstant
     TransientInputTypeTimeVariant
@@ -4131,7 +4131,7 @@ Public Enum TransientEventCodes
 End Enum
 
 ''' <summary>
-''' Used in ComponentData.11.vb. The tolerance types of the tolerance panel (AS_ToleranceUC): 0 absolute,
+''' Used in ComponentData.SystemAndWorkspaceDefaults.vb. The tolerance types of the tolerance panel (AS_ToleranceUC): 0 absolute,
 ''' 1 relative, 2 either, 3 both. The defaults that use this member give only relative tolerances,
 ''' which the panel's and ToleranceStatus's checks accept for type 1 alone.
 ''' </summary>
@@ -4139,14 +4139,14 @@ Public Enum ToleranceCriteriaEnum
     Absolute = 1
 End Enum
 
-''' <summary>Used in RENVEVIAGraphFunctions.6.vb, SOLVMOD2.31.vb.</summary>
+''' <summary>Used in AFTGraphFunctions.SinglePumpSystemCurve.vb, SOLVMOD2.CvKvFromK.vb.</summary>
 Public Enum SpecialJunctionEnum
-    METER_CV_no_flow = 2 ' SpecialCondition codes (SpecCondEnum): 0 none, 2 open: the graph's ignored control valve is "not controlling and in Full Open state" (RENVEVIAGraphFunctions.6.vb:146-148; ControlValve.10.vb:164), then normal again
+    METER_CV_no_flow = 2 ' SpecialCondition codes (SpecCondEnum): 0 none, 2 open: the graph's ignored control valve is "not controlling and in Full Open state" (AFTGraphFunctions.SinglePumpSystemCurve.vb:146-148; ControlValve.ListItemsAndDataConsistency.vb:164), then normal again
     NORMAL_JUNCTION = 0
     JctIsReliefOpenedByUser = 2
 End Enum
 
-''' <summary>Used in SOLVMOD2.28.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipePropsAndMixingKFactors.vb.</summary>
 Public Enum SolverParameterEnum
     SolverParameter_Velocity
     SolverParameter_Pressure
@@ -4154,7 +4154,7 @@ Public Enum SolverParameterEnum
     SolverParameter_Temperature
 End Enum
 
-''' <summary>Used in ScenarioManager.10.vb, Workspace_Mod.7.vb.</summary>
+''' <summary>Used in ScenarioManager.DeleteLoadAndConvert.vb, Workspace_Mod.QuitAndSelectionState.vb.</summary>
 ''' Compared with FileIO_Mod.SaveStatus, so the numbers are those of FileIO_Mod.SaveStateEnum.
 Public Enum SaveStatusEnum
     notSaving = 1 ' NotInProgress
@@ -4163,35 +4163,35 @@ Public Enum SaveStatusEnum
     SaveOccuredandlockcreated = 21 ' Complete
 End Enum
 
-''' <summary>Used in AFTAPI.2.vb, ComponentData.13.VB, Junction_Mod.4.vb and 5 more.</summary>
+''' <summary>Used in AFTAPI.ScenarioCommandsAndModelXml.vb, ComponentData.SystemPropertiesStructure.vb, Junction_Mod.LossInputsAndTypeTexts.vb and 5 more.</summary>
 Public Enum ReturnCode
     Failure
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum RestraintEnum
-    rztRockGrout = 7 ' the three rock restraints, 7-9, that take a rock rigidity (Pipe_Cls.11.vb:883)
+    rztRockGrout = 7 ' the three rock restraints, 7-9, that take a rock rigidity (Pipe_Cls.FillMDGrid.vb:883)
     rztRockFC = 8
     rztRockMat = 9
-    rztBuriedWaveCheckConcrete = 10 ' the buried restraint with a wave speed increase (Pipe_Cls.11.vb:896)
+    rztBuriedWaveCheckConcrete = 10 ' the buried restraint with a wave speed increase (Pipe_Cls.FillMDGrid.vb:896)
 End Enum
 
-''' <summary>Used in SolveMod.78.vb.</summary>
+''' <summary>Used in SolveMod.TransientUpdate.vb.</summary>
 Public Enum ReliefValveStateEnum
     ReliefValveOperating
     ReliefValveClosed
 End Enum
 
-''' <summary>Used in SolveMod.27.vb.</summary>
+''' <summary>Used in SolveMod.JctAndPipePressureDrop.vb.</summary>
 Public Enum ReliefValveLossType
     Consult_Factory
     Enter_Kv
 End Enum
 
-''' <summary>Used in SOLVMOD2.26.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressorDP.vb.</summary>
 Public Enum PumpPropertiesTypeEnum
     ' Compared with the pump's PumpType (GlobalDeclarations.PumpTypeEnum) in CompressorDP, by the rise
-    ' each branch takes (Pump.7.vb): 4 a fixed pressure rise (PressureRiseSolver), 3 a fixed head rise
+    ' each branch takes (Pump.SolverVariablesAndConfigSort.vb): 4 a fixed pressure rise (PressureRiseSolver), 3 a fixed head rise
     ' (HeadRiseSolver), 5 a fixed compression ratio; the fan curve fit is no pump type here: numbered
     ' past them, so it matches none.
     CDP_POLY_PERCENT = 4
@@ -4200,26 +4200,26 @@ Public Enum PumpPropertiesTypeEnum
     FAN_CURVE_FIT = 10
 End Enum
 
-''' <summary>Used in Pump.22.vb.</summary>
+''' <summary>Used in Pump.SolverDataAndCurveAdjust.vb.</summary>
 Public Enum PumpPowerTypeEnum
     PowerTypeWHP
     PowerTypeBHP
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum PumpOptimizeFlagEnum
     eOPTFlagSized
     eOPTFlagCostInSizing
     eOPTFlagCostReportOnly
 End Enum
 
-''' <summary>Used in AnalysisSetup_Form.3.vb.</summary>
+''' <summary>Used in AnalysisSetup_Form.LoadCloseAndAccordionClicks.vb.</summary>
 Public Enum PropCode
     jun_PUMP = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
     jun_FLOW = 3
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum ProductCodeConstants
     LargeIcon
     MediumIcon
@@ -4227,32 +4227,32 @@ Public Enum ProductCodeConstants
     XSmallIcon
 End Enum
 
-''' <summary>Used in ComponentData.2.vb, Pump.14.vb.</summary>
+''' <summary>Used in ComponentData.ToolboxPrefDefaults.vb, Pump.ParseJctTypeData.vb.</summary>
 Public Enum PressureTypes
     Gauge_Pressure
     Differential_Pressure
     Absolute
-    Gauge = 1 ' ParameterData.PressureType's pressure (1, set on every load, UserOptions_Form.6.vb), handed to GetPreferredPressureUnits, whose differential form the pump's rise takes (Pump.15.vb)
+    Gauge = 1 ' ParameterData.PressureType's pressure (1, set on every load, UserOptions_Form.LoadWorkspaceAndParamOptions.vb), handed to GetPreferredPressureUnits, whose differential form the pump's rise takes (Pump.InitializeJctType.vb)
 End Enum
 
-''' <summary>Used in ChangeUnits_Form.vb, ComponentData.17.vb, CreateCvVsTime_Form.vb and 5 more.</summary>
+''' <summary>Used in ChangeUnits_Form.vb, ComponentData.PulsationAndWorkspaceInfo.vb, CreateCvVsTime_Form.vb and 5 more.</summary>
 Public Enum PreferredUnits
     SecDisplay = 24 ' the Time family (Units_Mod.UnitFamily(24)): time columns and labels show the preferred time unit
 End Enum
 
-''' <summary>Used in Bend_Form.4.vb.</summary>
+''' <summary>Used in Bend_Form.LoadElbowData.vb.</summary>
 Public Enum PipeModelFromEnum
     PipeModelPivotMainline = 5 ' no pipe geometry of this name (Pipe.Geometry takes GlobalDeclarations.PipeGeomEnum, 0 to 4): numbered past them, so no pipe is taken for one
     PipeModelPivotDiverging = 6 ' as PipeModelPivotMainline
 End Enum
 
-''' <summary>Used in Optimization_Mod.23.vb.</summary>
+''' <summary>Used in Optimization_Mod.OptimizeGA.vb.</summary>
 Public Enum ParamRealFormat
     LongInteger
     RealDoublePrecision
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum PageLayoutVR
     ShowPipePageVR
     ShowNumberVR
@@ -4268,12 +4268,12 @@ Public Enum PROutputEnum
     kv
 End Enum
 
-''' <summary>Used in SolveMod.67.vb.</summary>
+''' <summary>Used in SolveMod.GeneralFlowBalance.vb.</summary>
 Public Enum OutputVariableEnum
     outputvariableFLOW_JCT
 End Enum
 
-''' <summary>Used in RENVEVIAGraphFunctions.8.vb.</summary>
+''' <summary>Used in AFTGraphFunctions.MultiPumpCompositeCurve.vb.</summary>
 Public Enum OutputParameterTypeEnum
     PumpFlowI
     PumpFlowM
@@ -4281,7 +4281,7 @@ Public Enum OutputParameterTypeEnum
     Pressure
 End Enum
 
-''' <summary>Used in SolveMod.17.vb.</summary>
+''' <summary>Used in SolveMod.PipeDesignAlerts.vb.</summary>
 Public Enum OutputParamEnum
     PropPUMPDONOTHINGFLAG
     oparamSTRUHEAD
@@ -4289,7 +4289,7 @@ Public Enum OutputParamEnum
     PropAREA
 End Enum
 
-''' <summary>Used in Junction_Mod.2.vb, Orifice_Form.6.vb, Tank.8.vb.</summary>
+''' <summary>Used in Junction_Mod.CostInfoAndEventText.vb, Orifice_Form.LoadOrificeData.vb, Tank.FillJctTypeGrid.vb.</summary>
 Public Enum OptimizeType
     kInLPP
     OptNone
@@ -4302,7 +4302,7 @@ Public Enum OptimizeLevelStyle
     OptNone
 End Enum
 
-''' <summary>Used in CheckValve.3.vb.</summary>
+''' <summary>Used in CheckValve.ChangeParamsAndLossFactors.vb.</summary>
 Public Enum OptimizationType
     optNotSet
     optCustomCurve
@@ -4310,9 +4310,9 @@ Public Enum OptimizationType
     optNone
 End Enum
 
-''' <summary>Used in Dialog_Mod.2.vb.</summary>
+''' <summary>Used in Dialog_Mod.OpenBuildFile.vb.</summary>
 Public Enum ModelYesNoCancelEnum
-    modelNo = 0 ' SaveLastScenario: -1 yes, 0 no (UserOptions_Form.3.vb:704-707)
+    modelNo = 0 ' SaveLastScenario: -1 yes, 0 no (UserOptions_Form.PageSelectAndDefaults.vb:704-707)
     modelYes = -1
 End Enum
 
@@ -4321,13 +4321,13 @@ Public Enum ModFlowType
     diCFS
 End Enum
 
-''' <summary>Used in CheckValveForceBalance_Form.4.vb.</summary>
+''' <summary>Used in CheckValveForceBalance_Form.CvThetaGraph.vb.</summary>
 Public Enum LossTypeFlags
     Upstream_CV
     Upstream_KV
 End Enum
 
-''' <summary>Used in ControlValve.4.vb.</summary>
+''' <summary>Used in ControlValve.EventPropertiesAndLossFactor.vb.</summary>
 Public Enum LossOpt
     None
     Kfac
@@ -4335,22 +4335,22 @@ Public Enum LossOpt
     Kv
 End Enum
 
-''' <summary>Used in CheckValveForceBalance_Form.2.vb.</summary>
+''' <summary>Used in CheckValveForceBalance_Form.ActiveInputFlagsAndLoad.vb.</summary>
 Public Enum LOSS_CHOICE
     K
     KP
 End Enum
 
-''' <summary>Used in Optimization_Mod.7.vb.</summary>
+''' <summary>Used in Optimization_Mod.CheckModelSetupNonCritical.vb.</summary>
 Public Enum JunctionSpecStatusEnum
     SpecialConditionNoSpecial
     SpecialConditionNoInflow
 End Enum
 
-''' <summary>Used in ModelData_Mod.7.vb.</summary>
+''' <summary>Used in ModelData_Mod.BillOfMaterialsPipeInfo.vb.</summary>
 Public Enum JuncObj
-    ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331); each loop reads its own list
-    ' (JctAreaChange, JctElbow, JctCheckValve, JctControlValve: ModelData_Mod.7.vb:330-533).
+    ' NumberOfComponentTypes is indexed by junction type (SolveMod.ViewResults.vb:329-331); each loop reads its own list
+    ' (JctAreaChange, JctElbow, JctCheckValve, JctControlValve: ModelData_Mod.BillOfMaterialsPipeInfo.vb:330-533).
     CJE_AreaChange = 5
     CJE_Elbow = 6
     CJE_CheckValve = 10
@@ -4358,8 +4358,8 @@ Public Enum JuncObj
 End Enum
 
 ''' <summary>
-''' Used in SOLVE.Mod.vb, compared with a junction's ModelStatus, which is 0 when open and 1 to 5 or 11
-''' otherwise (SolveMod.47.vb, SolveMod.46.vb, SolveMod.63.vb); no code stores these statuses, so they
+''' Used in SolveMod.SolverSetupAndConnections.vb, compared with a junction's ModelStatus, which is 0 when open and 1 to 5 or 11
+''' otherwise (SolveMod.LegPressuresAndModelStatus.vb, SolveMod.JctSpecificData.vb, SolveMod.LegStatusAndTempRange.vb); no code stores these statuses, so they
 ''' are numbered after 11 (and IOFlowModule.Mod_StatEnum's 12 and 13) to match none.
 ''' </summary>
 Public Enum JctModelStatus
@@ -4369,47 +4369,47 @@ Public Enum JctModelStatus
     jctMdlStsTank = 17
 End Enum
 
-''' <summary>Used in Pipe_Form.4.vb.</summary>
+''' <summary>Used in Pipe_Form.ExternalConvectionAndTabChecks.vb.</summary>
 Public Enum InsulationTypeIndex
     Insulated
     CasedBuried
 End Enum
 
-''' <summary>Used in TeeWye_Form.4.vb.</summary>
+''' <summary>Used in TeeWye_Form.ArrangementDiagramAndCopy.vb.</summary>
 Public Enum HighligtState
     [On]
 End Enum
 
-''' <summary>Used in Pipe_Form.5.vb.</summary>
+''' <summary>Used in Pipe_Form.ButtonsAndFrictionCombos.vb.</summary>
 Public Enum HeatTransferModelEnum
     heatTransferBuriedPipe
 End Enum
 
-''' <summary>Used in Output_Mod.3.vb, SOLVMOD2.28.vb.</summary>
+''' <summary>Used in Output_Mod.SystemInfoAndOutputLayout.vb, SOLVMOD2.PipePropsAndMixingKFactors.vb.</summary>
 Public Enum GammaSourceEnum
     AutomaticCalc
     Gamma_UserSpecified
 End Enum
 
-''' <summary>Used in SOLVMOD2.2.vb, SOLVMOD2.4.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressibilityAndTemperature.vb, SOLVMOD2.SolverOnlyArraysSetup.vb.</summary>
 Public Enum GammaAccuracyEnum
     FastGamma
     Constant
 End Enum
 
-''' <summary>Used in SolveMod.87.vb.</summary>
+''' <summary>Used in SolveMod.GeneralGSCVariables.vb.</summary>
 Public Enum GSCGenericPhysObjTypeEnum
     gscGPOPipe
     gscGPOJunction
     gscGPOSurgeTank
 End Enum
 
-''' <summary>Used in JunctionCommon.3.vb.</summary>
+''' <summary>Used in JunctionCommon.FillEditGridAndCosts.vb.</summary>
 Public Enum GEGridComboListEnum
     geJctCostDBGridComboList
 End Enum
 
-''' <summary>Used in ComponentData.2.vb.</summary>
+''' <summary>Used in ComponentData.ToolboxPrefDefaults.vb.</summary>
 Public Enum FlowTypes
     Std
     Act
@@ -4417,13 +4417,13 @@ Public Enum FlowTypes
     None
 End Enum
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum FailureAction
     OpenFully
     Close
 End Enum
 
-''' <summary>Used in DBManager_Form.5.vb.</summary>
+''' <summary>Used in DBManager_Form.DBSectionItems.vb.</summary>
 Public Enum EngDBSourceIndicesEnum
     esiCurrentModel
     esiNone
@@ -4433,7 +4433,7 @@ End Enum
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum Databases
     ' SystemData.DatabaseSource codes that mix gases with the concentration balance, tested as a
-    ' pair like "(2 Or 3) And ConcentrationBalance" (SolveMod.11.vb:124).
+    ' pair like "(2 Or 3) And ConcentrationBalance" (SolveMod.ValveSumOutputVars.vb:124).
     DynamicGasMixing = 2
     [Default] = 3
 End Enum
@@ -4442,13 +4442,13 @@ End Enum
 Public Enum DatabaseEnum
     InsulationIndex
     InsulSectionIndex
-    DatabaseChempak = 2 ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 2 Chempak, 6 REFPROP)
+    DatabaseChempak = 2 ' SystemData.DatabaseSource codes (SOLVMOD2.SprayJctAndSaturationTemp.vb: 2 Chempak, 6 REFPROP)
     DatabaseREFPROP = 6
 End Enum
 
-''' <summary>Used in DBCustom_Mod.3.vb, SolveMod_InitialGuess.vb.</summary>
+''' <summary>Used in DBCustom_Mod.CustomCompAndFluidEdits.vb, SolveMod_InitialGuess.vb.</summary>
 Public Enum DBSourceEnum
-    RefProp = 6 ' SystemData.DatabaseSource: 6 REFPROP (SOLVMOD2.5.vb), as the composition call shows
+    RefProp = 6 ' SystemData.DatabaseSource: 6 REFPROP (SOLVMOD2.SprayJctAndSaturationTemp.vb), as the composition call shows
     PPDS = 1 ' guessed: no code shows which source this is
     edUserEditableDatabase
 End Enum
@@ -4461,7 +4461,7 @@ Public Enum CtrlValveType
     typeCtrlValvePSV
 End Enum
 
-''' <summary>Used in SolveMod.50.vb.</summary>
+''' <summary>Used in SolveMod.CheckPressures.vb.</summary>
 Public Enum ConvProp
     RefPressure
     RefPercent
@@ -4469,7 +4469,7 @@ Public Enum ConvProp
     RefAndBoth
 End Enum
 
-''' <summary>Used in Optimization_Mod.7.vb.</summary>
+''' <summary>Used in Optimization_Mod.CheckModelSetupNonCritical.vb.</summary>
 Public Enum ControlValveConstraintType
     CvMax
     CvMin
@@ -4477,11 +4477,11 @@ Public Enum ControlValveConstraintType
     OpMin
 End Enum
 
-''' <summary>Used in Workspace_Mod.11.vb.</summary>
+''' <summary>Used in Workspace_Mod.MergeModel.vb.</summary>
 Public Enum ConnectionEnum
     ' SystemData.DatabaseSource codes, as Load_ProjectFluids compares them: the single-fluid
     ' libraries (standard, ASME '97 steam) list their one fluid, Chempak and REFPROP their project
-    ' fluids and mixtures; the fluid panel pairs them so (AS_Fluid_GasUC.4.vb Load_SystemData).
+    ' fluids and mixtures; the fluid panel pairs them so (AS_Fluid_GasUC.SourceJunctionsAndLoad.vb Load_SystemData).
     Access = FluidDatabase.AFTStandard
     SQLServer = FluidDatabase.Engineering
     JSON = FluidDatabase.Chempak
@@ -4490,7 +4490,7 @@ End Enum
 
 ''' <summary>Used in Workspace_Mod.vb.</summary>
 Public Enum ColorCodeByPipeGroup
-    CodeOff = 0 ' WorkspacePipeLinkColorMode: 0 off, -1 all (Workspace_Mod.vb:520-529, PrimaryWindowTools.4.vb:59-64)
+    CodeOff = 0 ' WorkspacePipeLinkColorMode: 0 off, -1 all (Workspace_Mod.vb:520-529, PrimaryWindowTools.ColorMenusAndGraphLinks.vb:59-64)
     CodeAll = -1
 End Enum
 
@@ -4502,30 +4502,30 @@ Public Enum ChempakTempUnits
     tempK = 7
 End Enum
 
-''' <summary>Used in MDI_Form.14.vb.</summary>
+''' <summary>Used in MDI_Form.OptionsAndViewMenus.vb.</summary>
 Public Enum BookmarkType
     JUNCTION
     PIPELINE
 End Enum
 
-''' <summary>Used in Pump.6.vb.</summary>
+''' <summary>Used in Pump.TransientTextAndConsistency.vb.</summary>
 Public Enum AppTypes
     Surges
     SurgeLite
 End Enum
 
-''' <summary>Used in Output_Form.3.vb.</summary>
+''' <summary>Used in Output_Form.ExcelExportMenuWording.vb.</summary>
 Public Enum AppNumberEnum
     appexpFan
 End Enum
 
-''' <summary>Used in AFTAPI.vb, AS_Fluid_GasUC.3.vb, GlobalDeclarations.vb and 7 more.</summary>
+''' <summary>Used in AFTAPI.vb, AS_Fluid_GasUC.ButtonClicks.vb, GlobalDeclarations.vb and 7 more.</summary>
 Public Enum AppNumber
     CSM4COMP
     GTMAS4
 End Enum
 
-''' <summary>Used in AFTGraphFunctions.2.vb, Optimization_Mod.18.vb, Pump.17.vb and 2 more.</summary>
+''' <summary>Used in AFTGraphFunctions.PumpVsSystemAndUnitConversion.vb, Optimization_Mod.UpdateObjectiveAndVariables.vb, Pump.FillJctTypePopUp.vb and 2 more.</summary>
 Public Enum controlTypeEnum
     ' The pump's ControlIfExceeded, PumpExceedCtrlEnum's codes (0 always, 1 above, 2 below).
     IfAbove = 1
@@ -4533,7 +4533,7 @@ Public Enum controlTypeEnum
     Always = 0
     ' The pump's ControlType, PumpCtrlTypeEnum's codes (0 none, 1 volume flow, 2 mass flow,
     ' 3 discharge head, 4 discharge pressure, 6 suction pressure); the control for volume flow
-    ' (SOLVMOD2.10.vb:545) is 1.
+    ' (SOLVMOD2.CompressorCalcs.vb:545) is 1.
     ctNONE = 0
     ctCONTROL_FLOW = 1
     ctCONTROL_MASS_FLOW = 2
@@ -4552,9 +4552,9 @@ Public Enum controlTypeEnum
     CompressorControlSpeed
 End Enum
 
-''' <summary>Used in Output_Mod.2.vb, SOLVMOD2.2.vb, SOLVMOD2.28.vb and 4 more.</summary>
+''' <summary>Used in Output_Mod.GeneralFluidInfo.vb, SOLVMOD2.CompressibilityAndTemperature.vb, SOLVMOD2.PipePropsAndMixingKFactors.vb and 4 more.</summary>
 Public Enum DataBaseSourceEnum
-    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 1 standard library, 2 and 3 Chempak, 4
+    ' SystemData.DatabaseSource codes (SOLVMOD2.SprayJctAndSaturationTemp.vb: 1 standard library, 2 and 3 Chempak, 4
     ' steam tables, 6 and 7 REFPROP), each member by what its branch calls or shows.
     dbsourceARROW = 1
     dbSourceAFT = 2
@@ -4568,7 +4568,7 @@ Public Enum DataBaseSourceEnum
     DatabaseSourceFlo = 3 ' paired with Chempak for the concentrations, as 3 is with 2
     RefProp = 6
     FromREFPROP = 6
-    FromNIST = 7 ' the other REFPROP code (SOLVMOD2.5.vb:63); which of the two is 7 is not shown
+    FromNIST = 7 ' the other REFPROP code (SOLVMOD2.SprayJctAndSaturationTemp.vb:63); which of the two is 7 is not shown
     ' The two branches of SOLVMOD2.vb that call Z_Fluid, which serves 1 and 4; both do the same,
     ' so which is 1 is not shown.
     Custom_DataTables_XLSX = 1
@@ -4583,13 +4583,13 @@ Public Enum DataBaseSourceEnum
     RawDataSet = 21 ' guessed: no code writes this Pipe.AmbientFluidDB value
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.3.vb, Pipe_Cls.2.vb, SizingSummary_Form.5.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.ArrangeFormAndTubeData.vb, Pipe_Cls.CostLinkAndSegmentProperties.vb, SizingSummary_Form.CommonSizeGroupsAndConstraints.vb.</summary>
 Public Enum optimizeEnum
     optimizeOff
     OptimizeCost
     OptimizeBoth
-    PipeDifferentLengthsEndsConstantSameMatChapSize = 5 ' Pipe_Cls.2.vb:255 '5: a sized pipe (optlevelDiscrete, as SizingCostAssignments_UC sets it)
-    PipeDifferentChapMatSizeBasedOnPipeLink = 1 ' Pipe_Cls.2.vb:257 '1: a dependent pipe (optlevelDependentDesignCase)
+    PipeDifferentLengthsEndsConstantSameMatChapSize = 5 ' Pipe_Cls.CostLinkAndSegmentProperties.vb:255 '5: a sized pipe (optlevelDiscrete, as SizingCostAssignments_UC sets it)
+    PipeDifferentChapMatSizeBasedOnPipeLink = 1 ' Pipe_Cls.CostLinkAndSegmentProperties.vb:257 '1: a dependent pipe (optlevelDependentDesignCase)
     optimizeREQUIRED = 5 ' the number it had
 End Enum
 
@@ -4608,7 +4608,7 @@ Public Enum zImpellerVariationTypeEnum
     ImpellerVariationSize
 End Enum
 
-''' <summary>Used in SolveMod.78.vb.</summary>
+''' <summary>Used in SolveMod.TransientUpdate.vb.</summary>
 Public Enum variableSpeedpumpTypeEnum
     HeadRisePump
     PressureRisePump
@@ -4633,31 +4633,31 @@ Public Enum thermalInsulationTypeEnum
     thermalinsulType_Internal
 End Enum
 
-''' <summary>Used in Scenario.8.vb.</summary>
+''' <summary>Used in Scenario.ReadArchiveAndSettings.vb.</summary>
 Public Enum tcpChecklist
     unlTransFlows
     transChecklist
     hydChecklist
 End Enum
 
-''' <summary>Used in Pump_Form.9.vb.</summary>
+''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
 Public Enum slurryderateImpellerLinkEnum
     slurryderateLinkToPumpCurve
     slurryderateSpecify
 End Enum
 
-''' <summary>Used in EPANetFile.3.vb.</summary>
+''' <summary>Used in EPANetFile.Export.vb.</summary>
 Public Enum pipeFrictionType
     AbsoluteSetting = 0
     HazenSetting = 3
 End Enum
 
-''' <summary>Used in Optimization_Mod.4.vb.</summary>
+''' <summary>Used in Optimization_Mod.CalcAllCosts.vb.</summary>
 Public Enum optobjOptimizeLevelEnum
     optdegreesOptimizeDB
 End Enum
 
-''' <summary>Used in Valve_Form.15.vb.</summary>
+''' <summary>Used in Valve_Form.ButtonsAndReducedPortLoss.vb.</summary>
 Public Enum optimumEnum
     optNotAnOption
     optCostReportOnly
@@ -4671,71 +4671,71 @@ Public Enum optCostRefersToTypeEnum
     optCostRefersToAddLoss
 End Enum
 
-''' <summary>Used in Workspace_Mod.15.vb.</summary>
+''' <summary>Used in Workspace_Mod.PasteAndUndo.vb.</summary>
 Public Enum objJctTypeEnum
     PUMP = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
-''' <summary>Used in SolveMod.51.vb.</summary>
+''' <summary>Used in SolveMod.SpecialJctStatus.vb.</summary>
 Public Enum jValveTypeEnum
     jValveTypePSV
     jValveTypeSRV
     jValveTypeVacuumBreaker
 End Enum
 
-''' <summary>Used in JunctionCommon.2.vb.</summary>
+''' <summary>Used in JunctionCommon.CopyDataFromGrid.vb.</summary>
 Public Enum geEnumGridComboListChange
     geChangeAll
     geChangeSelection
     geSelectionPumpsOnly
 End Enum
 
-''' <summary>Used in HeatExchanger.9.vb.</summary>
+''' <summary>Used in HeatExchanger.InitAndBuildJctTypeData.vb.</summary>
 Public Enum flowEnum
     Mass
     StdVol
     MolarFlow
 End Enum
 
-''' <summary>Used in ReliefValve_Form.16.vb.</summary>
+''' <summary>Used in ReliefValve_Form.RateLimitsAndDesignAlerts.vb.</summary>
 Public Enum enuVRProfile
     Custom
     Back
 End Enum
 
-''' <summary>Used in Optimization_Mod.20.vb.</summary>
+''' <summary>Used in Optimization_Mod.PipeCostsAndOptimizeDiscrete.vb.</summary>
 Public Enum eVisibleName
     eCost
 End Enum
 
-''' <summary>Used in Valve_Form.11.vb.</summary>
+''' <summary>Used in Valve_Form.LoadValveData.vb.</summary>
 Public Enum eSourcePctDependentValues
     Absolute
     Relative
     OpenPct
 End Enum
 
-''' <summary>Used in SolveMod.48.vb.</summary>
+''' <summary>Used in SolveMod.JctVarLossAndSolutionControl.vb.</summary>
 Public Enum ePressureOption
     NONE
     PressureDrop
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb, TransientEventSimple.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb, TransientEventSimple.vb.</summary>
 Public Enum eParameter
-    Conductivity = 15 ' PreferredUnits index = unit family (Units_Mod.9.vb: 10 Diameter, for thickness; 15 Conductivity; 17 Convection Coefficient)
+    Conductivity = 15 ' PreferredUnits index = unit family (Units_Mod.UnitArraySetup.vb: 10 Diameter, for thickness; 15 Conductivity; 17 Convection Coefficient)
     LengthSmall = 10
     HeatTransferCoeff = 17
 End Enum
 
-''' <summary>Used in CheckValve_Form.7.vb.</summary>
+''' <summary>Used in CheckValve_Form.LoadCheckValveData.vb.</summary>
 Public Enum eOptimizeFlag
     None
     CostOnly
     CostAndReduced
 End Enum
 
-''' <summary>Used in Scenario.15.vb.</summary>
+''' <summary>Used in Scenario.UpdateScenario.vb.</summary>
 Public Enum eObjType
     ' A pipe is object type 2, as GetObjTag, FindParentArrayIndex (objtypesEnum.objtypePipe) and
     ' the scenario routines' literal 2 for pipes take it.
@@ -4749,37 +4749,37 @@ Public Enum eJctSpecialCondition
     _SCControlValveSpecialCondition_AtSetting
 End Enum
 
-''' <summary>Used in ModelData_Mod.6.vb.</summary>
+''' <summary>Used in ModelData_Mod.FillMDGSC.vb.</summary>
 Public Enum eGSCVarObject
     ePipe
 End Enum
 
-''' <summary>Used in Dialog_Mod_CB11.vb.</summary>
+''' <summary>Used in Dialog_Mod.BrowseAndCopyProtectionText.vb.</summary>
 Public Enum eDemoType
-    ' DemoType 0 is no demo (AutoSave.vb, FileIO_Mod.17.vb); the messages name Demo Option 1 and 3,
-    ' and 4 is the demo version that may not save (ScenarioManager.7.vb).
+    ' DemoType 0 is no demo (AutoSave.vb, FileIO_Mod.INIControlsAndMDPrefRead.vb); the messages name Demo Option 1 and 3,
+    ' and 4 is the demo version that may not save (ScenarioManager.SetScenarioAndMerge.vb).
     eDemo_Model = 1
     eDemo_Sample = 3
     eDemo_None = 4
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eCtrlIfExceededType
     eCIENone
     eCIEAbove
     eCIEBelow
 End Enum
 
-''' <summary>Used in Valve.9.vb.</summary>
+''' <summary>Used in Valve.FillJctTypePopUp.vb.</summary>
 Public Enum dataNameEnum
     Cv
     Area
     XT
 End Enum
 
-''' <summary>Used in Bend_Form.5.vb.</summary>
+''' <summary>Used in Bend_Form.TransferDataAndLossInputs.vb.</summary>
 Public Enum darby3KLossTypeEnum
-    darby3KUser_Ktot = 16 ' the user 3-K of a bend (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser; Bend_Form.4.vb:293)
+    darby3KUser_Ktot = 16 ' the user 3-K of a bend (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser; Bend_Form.LoadElbowData.vb:293)
 End Enum
 
 ''' <summary>Used in CheckValve.vb.</summary>
@@ -4796,10 +4796,10 @@ Public Enum VersionNumEnum
     RepairLetterOnly
 End Enum
 
-''' <summary>Used in SolveMod.8.vb.</summary>
+''' <summary>Used in SolveMod.JctOutputVarsSpecial.vb.</summary>
 Public Enum ValvesumEnum
-    valvesumCV = 7 ' GetValveSumOutputVars' codes, valvesumOutputEnum's (7 Cv; SolveMod.62.vb:89 passes 4 for the pressure drop)
-    valvesumReqCapacity = 10 ' taken as the valve's flow area (SolveMod.8.vb:65-70): valvesumArea
+    valvesumCV = 7 ' GetValveSumOutputVars' codes, valvesumOutputEnum's (7 Cv; SolveMod.ValveStateAndSolutionProgress.vb:89 passes 4 for the pressure drop)
+    valvesumReqCapacity = 10 ' taken as the valve's flow area (SolveMod.JctOutputVarsSpecial.vb:65-70): valvesumArea
     valvesumCStar = 32 ' Guessed: no valve summary code of this name; numbered past valvesumOutputEnum's
 End Enum
 
@@ -4810,170 +4810,170 @@ Public Enum ValveKTypes
     typevalveCalcKFromCDA
 End Enum
 
-''' <summary>Used in SOLVMOD2.27.vb.</summary>
+''' <summary>Used in SOLVMOD2.ChempakSetupAndOrificeArea.vb.</summary>
 Public Enum UnitsMassMoleFractionsEnum
     ' ConcentrationBasisEnum's 1 mass, 2 mole: mole input is switched with MixType 2, which
-    ' multiplies by the molecular weights as langMoleFraction does (SOLVMOD2.27.vb:65-101).
+    ' multiplies by the molecular weights as langMoleFraction does (SOLVMOD2.ChempakSetupAndOrificeArea.vb:65-101).
     langMoleFraction = 2
     langMassFraction = 1
 End Enum
 
-''' <summary>Used in Output_Mod.3.vb.</summary>
+''' <summary>Used in Output_Mod.SystemInfoAndOutputLayout.vb.</summary>
 Public Enum UnitsEnumConstants
     unitsPressure = 6
     unitsTemperature = 7
 End Enum
 
-''' <summary>Used in Tank.8.vb.</summary>
+''' <summary>Used in Tank.FillJctTypeGrid.vb.</summary>
 Public Enum TankKnownParameters
     kLiquidLevelAndSurfacePressure
     kSurfacePressureToBeCalculated
     kLiquidLevelToBeCalculated
 End Enum
 
-''' <summary>Used in SOLVMOD2.7.vb.</summary>
+''' <summary>Used in SOLVMOD2.ConcentrationAndEnthalpyUpdates.vb.</summary>
 Public Enum SystemGasPropertyAccessEnum
-    ' SystemData.DatabaseSource codes (SOLVMOD2.5.vb: 2 Chempak, 4 steam, 6 REFPROP).
+    ' SystemData.DatabaseSource codes (SOLVMOD2.SprayJctAndSaturationTemp.vb: 2 Chempak, 4 steam, 6 REFPROP).
     stm = 4
     refprop = 6
     chempak = 2
 End Enum
 
-''' <summary>Used in SolveMod.35.vb.</summary>
+''' <summary>Used in SolveMod.HeatTransferCoefficients.vb.</summary>
 Public Enum StatusClosedEnum
     UseFlow
     ' The closed statuses GetStatusFromClosedBy gives a ModelStatus from a closed-by tag: 3 and 4, as
-    ' the code reads them (SolveMod.46.vb and Graphics.3.vb: pipe or junction closed at 1, 3 or 4;
-    ' SolveMod.56.vb: a control valve at 3 or 4 checks its own tag; SolveMod.51.vb puts a status
+    ' the code reads them (SolveMod.JctSpecificData.vb and Graphics.DisplayVisualReport.vb: pipe or junction closed at 1, 3 or 4;
+    ' SolveMod.WallTempAndClosedLegs.vb: a control valve at 3 or 4 checks its own tag; SolveMod.SpecialJctStatus.vb puts a status
     ' above 2 back to its tag's), in declaration order. At 1 a pipe closed by a junction's tag was
     ' taken for a pipe closed by itself, so the closed leg's pressures never reached that junction.
     ClosedByScenario = 3
     ClosedByJunction = 4
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum StagnationTypeEnum
     Stagnation
 End Enum
 
-''' <summary>Used in PumpSuggestForm.3.vb.</summary>
+''' <summary>Used in PumpSuggestForm.SourceDBAndPumpArray.vb.</summary>
 Public Enum SpecialOutEnum
     SpecialOutNPSH
     SpecialOutBEP
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum SpecialConditionValue
     NoSpecialCondition
     ClosedSpecified
     FailedOpenSpecified
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.10.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.LoadHexData.vb.</summary>
 Public Enum SpecWinOptimize
     DoNotOptimize
     CostReportOnly
     AutomatedSize
 End Enum
 
-''' <summary>Used in Workspace_Mod.9.vb.</summary>
+''' <summary>Used in Workspace_Mod.SwitchPipeAndZoomFit.vb.</summary>
 Public Enum SolverValveVars
     ValveClosed
     ValveLocked
 End Enum
 
-''' <summary>Used in Optimization_Mod.20.vb.</summary>
+''' <summary>Used in Optimization_Mod.PipeCostsAndOptimizeDiscrete.vb.</summary>
 Public Enum SolvePhaseEnum
     Undefined
     PenaltySolve
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.14.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.DetermineEndCell.vb.</summary>
 Public Enum SolutionMethodOptions
     SolutionMethodMethodOfBoundedIncrement
     SolutionMethodMethodOfCharacteristics
     SolutionMethodRectangularGrid
 End Enum
 
-''' <summary>Used in Junction_Mod.2.vb.</summary>
+''' <summary>Used in Junction_Mod.CostInfoAndEventText.vb.</summary>
 Public Enum SlurrydiaFlowEnum
     SlurrydiaFlowSlurry
     SlurrydiaFlowSolid
     SlurrydiaFlowLiquid
 End Enum
 
-''' <summary>Used in Pump.22.vb.</summary>
+''' <summary>Used in Pump.SolverDataAndCurveAdjust.vb.</summary>
 Public Enum SlurryDerateMethodEnumB
     SlurryDerateMethodCompressImpeller
 End Enum
 
-''' <summary>Used in Junction_Mod.8.vb.</summary>
+''' <summary>Used in Junction_Mod.CommonDataTransfer.vb.</summary>
 Public Enum ShowNumberEnums
     shownumNone
     shownumNumOn
     shownumNameOn
 End Enum
 
-''' <summary>Used in Scenario.15.vb.</summary>
+''' <summary>Used in Scenario.UpdateScenario.vb.</summary>
 ''' Compared with FileIO_Mod.SaveStatus, so the numbers are those of FileIO_Mod.SaveStateEnum.
 Public Enum SaveState
     SaveInProgress = 20 ' the last step before Complete
     SaveRequested = 2 ' Started
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.15.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.RowCountsAndOptions.vb.</summary>
 Public Enum SOLUTION_METHODS
     RENVEVIA_CLASSIC
     RENVEVIA_ONCE_THROUGH
     RENVEVIA_FULLY_IMPLICIT
 End Enum
 
-''' <summary>Used in SolveMod.92.vb.</summary>
+''' <summary>Used in SolveMod.AppliedStandards.vb.</summary>
 Public Enum RoughnessCorrelationEnum
     PlasticPipeData
     App_XVII_NoRoughnessData
     Abs_Roughness_none
 End Enum
 
-''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
 Public Enum ReliefValveTypeConstants
-    Internal = 1 ' the relief valve's ValveType: 1 internal, 2 at exit, 3 inline exit (ReliefValve.5.vb:160-165, .9.vb:497-509)
+    Internal = 1 ' the relief valve's ValveType: 1 internal, 2 at exit, 3 inline exit (ReliefValve.FillJctTypeMDGrid.vb:160-165, ReliefValve.JctTypeBuildAndPopUp.vb:497-509)
     [Exit] = 2
     InlineExit = 3
 End Enum
 
-''' <summary>Used in PumpSuggestForm.5.vb.</summary>
+''' <summary>Used in PumpSuggestForm.InternetDataAndSourceOptions.vb.</summary>
 Public Enum PumpContributedEnum
     SuggestPump
     PumpInUnits
 End Enum
 
-''' <summary>Used in Pump.14.vb.</summary>
+''' <summary>Used in Pump.ParseJctTypeData.vb.</summary>
 Public Enum PumpCategoryTypes
     Coupled
     PATSystem
     Not_Assigned
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.TransientTransferAndFormEvents.vb.</summary>
 Public Enum PressureJctEvents
     JctFirstEvent
     JctSecondEvent
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.TransientTransferAndFormEvents.vb.</summary>
 Public Enum PressJctDepValuesEnum
     PressJctAbsoluteValues
     PressJctCustomIntervalValues
 End Enum
 
-''' <summary>Used in ComponentData.8.vb.</summary>
+''' <summary>Used in ComponentData.APIInputParameterData.vb.</summary>
 Public Enum PositiveDisplacementFlowrateTypeEnum
     FromSpeed
     FromSpeedAndPreset
 End Enum
 
-''' <summary>Used in Branch_Form.5.vb.</summary>
+''' <summary>Used in Branch_Form.LoadBranchData.vb.</summary>
 Public Enum PipeOptFlagEnum
     usNoSzCstRpt
     usOnlyCstRpt
@@ -4987,26 +4987,26 @@ Public Enum PhysicalPropertiesEnum
     paramGroupCost
 End Enum
 
-''' <summary>Used in Pipe_Form.9.vb.</summary>
+''' <summary>Used in Pipe_Form.ElevGridKeyDownAndLoad.vb.</summary>
 Public Enum ParameterSpecifier
     Length
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum ParameterConstants
     InitialTankLevel
     InitialTankPressure
     AllParameters
 End Enum
 
-''' <summary>Used in GraphData_Form.27.vb.</summary>
+''' <summary>Used in GraphData_Form.GraphParamsLoad.vb.</summary>
 Public Enum PORAORTypeEnum
-    PORAORperff50 = 1 ' the graph's PORAOR flags: POR 1, AOR 2, both 3 (GraphData_Form.26.vb:214-229)
+    PORAORperff50 = 1 ' the graph's PORAOR flags: POR 1, AOR 2, both 3 (GraphData_Form.GraphParamsSave.vb:214-229)
     PORAORperff75 = 2
     PORAORBoth = 3
 End Enum
 
-''' <summary>Used in Output_Mod.5.vb.</summary>
+''' <summary>Used in Output_Mod.OutputParameterLists.vb.</summary>
 Public Enum OutputStatus
     noDisplay
     ForcedDisplay
@@ -5026,35 +5026,35 @@ Public Enum OutputJctParamEnum
     juncParam_Component_Type
 End Enum
 
-''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum OptimizeOptionEnum
     DoNotOptimize
     IncludeCostOnly
     DesignAndCost
 End Enum
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum OptimizeFlags
     NoOptimization
     OptimizeReportOnly
     IncludeInOptimize
 End Enum
 
-''' <summary>Used in Optimization_Mod.22.vb.</summary>
+''' <summary>Used in Optimization_Mod.RangeSetsJctListsAndGA.vb.</summary>
 Public Enum OptimizationMethodEnumeration
     GLOBAL_GA
     GLOBAL_CPSO
     GLOBAL_CGA
 End Enum
 
-''' <summary>Used in Venturi_Form.3.vb.</summary>
+''' <summary>Used in Venturi_Form.ComAliasAndArrangeForm.vb.</summary>
 Public Enum OptimizationEnum
     OptimizeNone
     OptimizeCost
     OptimizeAll
 End Enum
 
-''' <summary>Used in GlobalEdit_Pipe_Form.5.vb, SolveMod.47.vb, TransientOutputFile.8.vb.</summary>
+''' <summary>Used in GlobalEdit_Pipe_Form.PipeListAndSelection.vb, SolveMod.LegPressuresAndModelStatus.vb, TransientOutputFile.MaxMinAndParameterChecks.vb.</summary>
 Public Enum ObjectTypeEnum
     PipeType
     ObjTypeTank = 2 ' junction types (NumberOfComponentTypes index / compared with .JctType)
@@ -5064,147 +5064,147 @@ End Enum
 ''' <summary>Used in Units_Mod.vb.</summary>
 Public Enum ObjectStatusEnum
     ' Compared with the unit data's FamilyStatus and UnitType().Status (Units_Mod.vb:233, 514,
-    ' 518), which hold Units_Mod.14.vb's unitstatusEnum.
+    ' 518), which hold Units_Mod.UnitEnumsAndCustomCSV.vb's unitstatusEnum.
     statusActive = unitstatusEnum.unitstatusActive
 End Enum
 
-''' <summary>Used in JunctionCommon.10.vb, JunctionCommon.5.vb, ModelData_Mod.6.vb and 2 more.</summary>
+''' <summary>Used in JunctionCommon.InitializeAndAddPipe.vb, JunctionCommon.CdASolverAndCostInfo.vb, ModelData_Mod.FillMDGSC.vb and 2 more.</summary>
 Public Enum NumberAndName
     Number_Only
     Name_Only
     Display_Both
 End Enum
 
-''' <summary>Used in DesignAlertMgr_Form.4.vb.</summary>
+''' <summary>Used in DesignAlertMgr_Form.ObjectListAndAlertFiles.vb.</summary>
 Public Enum MsgErrType
     MsgError
 End Enum
 
-''' <summary>Used in Valve_Form.17.vb.</summary>
+''' <summary>Used in Valve_Form.TransientAndCostOptions.vb.</summary>
 Public Enum LossMethodType
     LossMethodType_3K_user = 11 ' the valve's user 3-K, darby3KLossTypeValveEnum.darby3KLossTypeValveUser (0 is the 45-degree angle valve)
 End Enum
 
-''' <summary>Used in Optimization_Mod.18.vb.</summary>
+''' <summary>Used in Optimization_Mod.UpdateObjectiveAndVariables.vb.</summary>
 Public Enum LayerType
     insulation_
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.3.vb, Junction_Mod.9.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.ArrangeFormAndTubeData.vb, Junction_Mod.EquationImageAndFinalXfer.vb.</summary>
 Public Enum JunctionTypesEnum
     jcttyp_Valve = 8 ' junction types (JunctionTypeEnum.VALVE, HEAT_EXCH)
     jcHeatExchanger = 15
 End Enum
 
-''' <summary>Used in SolveMod.27.vb.</summary>
+''' <summary>Used in SolveMod.JctAndPipePressureDrop.vb.</summary>
 Public Enum JunctionReliefValveType
     jctPilotActuatedReliefValve
     jctDirectActingReliefValve
 End Enum
 
-''' <summary>Used in SolveMod.67.vb.</summary>
+''' <summary>Used in SolveMod.GeneralFlowBalance.vb.</summary>
 Public Enum JunctionFlowTypeEnum
     Mass
     Volume
 End Enum
 
-''' <summary>Used in SOLVMOD2.31.vb.</summary>
+''' <summary>Used in SOLVMOD2.CvKvFromK.vb.</summary>
 Public Enum JctreliefvalveEnum
-    outletopenreliefvalve = 2 ' the two exit types (ReliefValve.5.vb:160-165): at exit, open;
-    outletvalvevalve = 3 ' inline exit, with its back pressure and two pipes (SolveMod.11.vb:955)
+    outletopenreliefvalve = 2 ' the two exit types (ReliefValve.FillJctTypeMDGrid.vb:160-165): at exit, open;
+    outletvalvevalve = 3 ' inline exit, with its back pressure and two pipes (SolveMod.ValveSumOutputVars.vb:955)
 End Enum
 
-''' <summary>Used in Bend_Form.4.vb.</summary>
+''' <summary>Used in Bend_Form.LoadElbowData.vb.</summary>
 Public Enum JctmodelSpecsCompute
     JctModelSpecsIgnore
     JctModelOptimizeReport
     JctModelOptimizeSolutionMode
 End Enum
 
-''' <summary>Used in Output_Mod.5.vb, SelectSpecial_Form.vb.</summary>
+''' <summary>Used in Output_Mod.OutputParameterLists.vb, SelectSpecial_Form.vb.</summary>
 Public Enum JctOutputParamID
     Volume = 71 ' Guessed: no code shows these (they were 0-2, the junction table's pressures); past its 1-70
     IncompVolume
     CumulativeCondensate
 End Enum
 
-''' <summary>Used in SOLVMOD2.4.vb.</summary>
+''' <summary>Used in SOLVMOD2.SolverOnlyArraysSetup.vb.</summary>
 Public Enum JctModel
     Branch_90Deg
     Stub
     Tfitting
 End Enum
 
-''' <summary>Used in SOLVMOD2.34.vb.</summary>
+''' <summary>Used in SOLVMOD2.TransientTankUpdate.vb.</summary>
 Public Enum JctDeclarations
     TankJunc = 2 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
-''' <summary>Used in ControlValve.2.vb.</summary>
+''' <summary>Used in ControlValve.JctTypeGridAndFullyOpenK.vb.</summary>
 Public Enum JCTSPCDEF
     jscClosed
     jscFullyOpen
     jscAlwaysControl
 End Enum
 
-''' <summary>Used in Pipe_Form.11.vb, Pipe_Form.20.vb.</summary>
+''' <summary>Used in Pipe_Form.UnitsSizesAndLossLists.vb, Pipe_Form.FillingDrainingAndFittings.vb.</summary>
 Public Enum InterfaceLocationType
     Quality
     Length
     Volume
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum InsulationLayerLocation
     FirstLayerIsInternal
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum IncludeInCostConstants
     DoNotInclude = ObjOptimizeFlagEnum.objoptimizeFlag_DoNotInclude
     IncludeInTotalCost = ObjOptimizeFlagEnum.objoptimizeFlag_IncludeAll
     CostReportOnly = ObjOptimizeFlagEnum.objoptimizeFlag_CostReportOnly
 End Enum
 
-''' <summary>Used in ComponentData.8.vb.</summary>
+''' <summary>Used in ComponentData.APIInputParameterData.vb.</summary>
 Public Enum HTResistanceIndexEnum
     idxGround
     idxInnerPipe
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum GeneralCurveFitType
     Equation
 End Enum
 
-''' <summary>Used in CheckValve_Form.7.vb, DBManage_Material_Form.5.vb.</summary>
+''' <summary>Used in CheckValve_Form.LoadCheckValveData.vb, DBManage_Material_Form.SetDefaultsAndDataSetLists.vb.</summary>
 Public Enum FormTypeEnum
     eForm_CheckValve = 10 ' junction type JunctionTypeEnum.CHECK_VALVE, as LoadJctsIntoCombo expects
     FORM_CXTC
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
+''' <summary>Used in AS_Fluid_GasUC.TransferFluidData.vb.</summary>
 Public Enum FluidIndexType
     IndividualFluid
     MixtureFluid
     MixtureFraction
 End Enum
 
-''' <summary>Used in Pipe_Form.5.vb.</summary>
+''' <summary>Used in Pipe_Form.ButtonsAndFrictionCombos.vb.</summary>
 Public Enum FlowParameterTypes
     MassFlowRate
     VolumetricFlowRate
     Velocity
 End Enum
 
-''' <summary>Used in SolveMod.81.vb.</summary>
+''' <summary>Used in SolveMod.PumpTransientData.vb.</summary>
 Public Enum DummyCompSolutionStatusFlag
     HasSolution
     SolutionClosedClosedPressureControl
     SolutionCloseCheckValve
 End Enum
 
-''' <summary>Used in AS_SolutionMethodUC.2.vb, AS_SolutionMethodUC.6.vb.</summary>
+''' <summary>Used in AS_SolutionMethodUC.ButtonAndRelaxationEvents.vb, AS_SolutionMethodUC.AdvancedParamsGrid.vb.</summary>
 Public Enum DialogType
     YesNo
 End Enum
@@ -5228,39 +5228,39 @@ Public Enum CurveFitmodeEnum
     CurveFitCurve
 End Enum
 
-''' <summary>Used in SOLVMOD2.24.vb, compared with Fluid.ViscosityCurveFitType: the fit codes of Fluid.vb, -3 polynomial and 2 x-y table (raw data, where viscosity is data column 2 and specific heat 3, as CP_Arrow reads).</summary>
+''' <summary>Used in SOLVMOD2.MachAndMarchFlowCalcs.vb, compared with Fluid.ViscosityCurveFitType: the fit codes of Fluid.vb, -3 polynomial and 2 x-y table (raw data, where viscosity is data column 2 and specific heat 3, as CP_Arrow reads).</summary>
 Public Enum CurveFitEquationType
     Eml_Eqn = -3
     LogLog = 2
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.11.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.UnitChanges.vb.</summary>
 Public Enum CtrlObjectType
     ControlHydPUMPTYPE
     ControlHydFCV
     ControlHydTANK
 End Enum
 
-''' <summary>Used in MDI_Form.6.vb.</summary>
+''' <summary>Used in MDI_Form.ModeProperties.vb.</summary>
 Public Enum CostlevelEnum
     CostNoCost
     CostCostAnsPumpEnergy
 End Enum
 
-''' <summary>Used in Pipe_Form.4.vb.</summary>
+''' <summary>Used in Pipe_Form.ExternalConvectionAndTabChecks.vb.</summary>
 Public Enum CopyType
     CopyEverythingNoSizes
     CopySomethingElseNameID
 End Enum
 
-''' <summary>Used in TransferPipeLayout_Form.9.vb.</summary>
+''' <summary>Used in TransferPipeLayout_Form.PlaceJunction.vb.</summary>
 Public Enum ControlValveTypesEnum
     FlowControlValve
     PressureSustainingValve
     PressureReducingValve
 End Enum
 
-''' <summary>Used in ControlValve.3.vb, ControlValve.4.vb, ControlValve.7.vb and 17 more.</summary>
+''' <summary>Used in ControlValve.SolverDataSetup.vb, ControlValve.EventPropertiesAndLossFactor.vb, ControlValve.ModelFileRead.vb and 17 more.</summary>
 Public Enum ControlType
     Head
     Pressure
@@ -5274,19 +5274,19 @@ Public Enum CheckFailCondition
     FailAtScheduled
 End Enum
 
-''' <summary>Used in CheckValve.3.vb, CheckValve.7.vb, CheckValve.vb and 10 more.</summary>
+''' <summary>Used in CheckValve.ChangeParamsAndLossFactors.vb, CheckValve.JctTypeDataParsing.vb, CheckValve.vb and 10 more.</summary>
 Public Enum losstypeEnum
     ' Each junction's LossType codes, as its own code writes and shows them (lossModelEnum's numbers):
     ' 0 Cv, 1 K, 2 K variable, 3 resistance curve, 5 Cv variable, 7 Kv, 8 Kv variable, 12 CdA, 14
     ' inline Cd; tees 0 post-loss, 1 detailed, 2 simple (TeeWye.vb:220-229). Heat exchanger
-    ' (HeatExchanger.5.vb:41-52, .3.vb:46-62): 1 K, 2 and 3 the curves that read raw data. Check
-    ' valve (CheckValve.4.vb:69-85): 0 Cv, 7 Kv, 1 K, 2, 3. Valve (Valve_Cls_A.vb:243-252, SolveMod.78):
-    ' 0 Cv, 1 K, 7 Kv; the change-parameter rows (ValveInstance.vb, ComponentData.8.vb) pair the two
+    ' (HeatExchanger.FillJctTypeMDGrid.vb:41-52, HeatExchanger.FillJctTypeGrid.vb:46-62): 1 K, 2 and 3 the curves that read raw data. Check
+    ' valve (CheckValve.ModelDataGridFill.vb:69-85): 0 Cv, 7 Kv, 1 K, 2, 3. Valve (Valve_Cls_A.vb:243-252, SolveMod.TransientUpdate.vb):
+    ' 0 Cv, 1 K, 7 Kv; the change-parameter rows (ValveInstance.vb, ComponentData.APIInputParameterData.vb) pair the two
     ' with xT and percent open (0, 7), the third takes a zero value (K, 1). Relief valve
-    ' (ReliefValve.5.vb:29-52, .9.vb:599, .10.vb:444): 0, 7, 1, 5 and 8 with xT, 12 Cd with area;
+    ' (ReliefValve.FillJctTypeMDGrid.vb:29-52, ReliefValve.JctTypeBuildAndPopUp.vb:599, ReliefValve.CopyAndPropertyChecks.vb:444): 0, 7, 1, 5 and 8 with xT, 12 Cd with area;
     ' the two variable ones (5, 8) stand in one case, which is which is not shown. Solver
-    ' (SOLVMOD2.31.vb): the user's value is returned as a Cv, a Kv converted, 5 and 8 the tables.
-    ' Orifice (Orifice_Form.7.vb:114-121): 0 Cd, 1 K, 3 curve, 14 inline Cd. Members no code
+    ' (SOLVMOD2.CvKvFromK.vb): the user's value is returned as a Cv, a Kv converted, 5 and 8 the tables.
+    ' Orifice (Orifice_Form.TransferAndUnloadOrificeData.vb:114-121): 0 Cd, 1 K, 3 curve, 14 inline Cd. Members no code
     ' shows keep their guessed numbers.
     UserSpecLoss = 2
     HeadLoss = 3
@@ -5339,9 +5339,9 @@ Public Enum losstypeEnum
     lsDimRatio = 48 ' Guessed
 End Enum
 
-''' <summary>Used in ControlValve.vb, JunctionCommon.4.vb, Valve_Cls.vb.</summary>
+''' <summary>Used in ControlValve.vb, JunctionCommon.InitialSolverData.vb, Valve_Cls.vb.</summary>
 Public Enum ValveLossTypeEnum
-    ValveLossCV = 0 ' the control valve's LossType: 0 Cv, 1 K, 7 Kv (ControlValve.2.vb:105-123)
+    ValveLossCV = 0 ' the control valve's LossType: 0 Cv, 1 K, 7 Kv (ControlValve.JctTypeGridAndFullyOpenK.vb:105-123)
     ValveLossK = 1
     valveLossTypeCv = 0 ' the valve's: 0 Cv, 7 Kv (Valve_Cls_A.vb:243-252), 10 equivalent length (Valve.vb:72)
     valveLossTypeKv = 7
@@ -5351,7 +5351,7 @@ Public Enum ValveLossTypeEnum
     LossTypeBaseAreaRatio = 18 ' Guessed: no code shows it; off 7, the Kv
 End Enum
 
-''' <summary>Used in SOLVMOD2.28.vb, SOLVMOD2.7.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipePropsAndMixingKFactors.vb, SOLVMOD2.ConcentrationAndEnthalpyUpdates.vb.</summary>
 Public Enum ChempakPropertyEnum
     ChempakGasConstantPT
     CPPropertyCp
@@ -5373,12 +5373,12 @@ Public Enum temperatureEnthalpyTypeEnum
     TEMPENTH_RELATIVE
 End Enum
 
-''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
 Public Enum specwinFieldEnum
     None
 End Enum
 
-''' <summary>Used in Pipe_Cls.5.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillEditGrid.vb.</summary>
 Public Enum sopSTATUSEnum
     sopSTATUSNone
     sopSTATUSClosed
@@ -5389,69 +5389,69 @@ Public Enum solutionstatusType
     solutionGood
 End Enum
 
-''' <summary>Used in ScenarioManager.4.vb.</summary>
+''' <summary>Used in ScenarioManager.FileReading.vb.</summary>
 Public Enum scenarioWSLabelStyle
     scenarioWSLabelStyleCompName
     scenarioWSLabelStyleCompNum
 End Enum
 
-''' <summary>Used in Pump_Form.14.vb.</summary>
+''' <summary>Used in Pump_Form.TransientGridAndGraphEvents.vb.</summary>
 Public Enum pudCustomDisplayUnitTypeEnum
     pudCustomRateOfFlow
     pudCustomMassFlowRate
 End Enum
 
-''' <summary>Used in Pipe_Cls.9.vb, RefProp.vb.</summary>
+''' <summary>Used in Pipe_Cls.SolverSetupAndPipeArea.vb, RefProp.vb.</summary>
 Public Enum propEnum
     VariableProps_All
     VariableProps_VISCOSITY
 End Enum
 
-''' <summary>Used in TransientOutputFile.5.vb.</summary>
+''' <summary>Used in TransientOutputFile.OutputOrderAndRecordIO.vb.</summary>
 Public Enum projectFluidEnum
-    projectFluidRP = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.2.vb:290-307)
+    projectFluidRP = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.ReadParamOrderAndDesc.vb:290-307)
     projectFluidCP = 6
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum pipeConductivityIntEnum
     UserSpecified
 End Enum
 
-''' <summary>Used in Pump_Form.18.vb.</summary>
+''' <summary>Used in Pump_Form.PumpModelTabAndInertia.vb.</summary>
 Public Enum pdUnitTypeEnum
     tpmUnitTypeMassFlow
     tpmUnitTypeVolumetric
 End Enum
 
-''' <summary>Used in SolveMod.51.vb.</summary>
+''' <summary>Used in SolveMod.SpecialJctStatus.vb.</summary>
 Public Enum orificeRemoteLocationEnum
     DOWNSTREAM
 End Enum
 
-''' <summary>Used in Optimization_Mod.19.vb.</summary>
+''' <summary>Used in Optimization_Mod.SetAndCheckJctCosts.vb.</summary>
 Public Enum optoptlevelEnum
     OptItemNoOptimize
     OptItemPostAnalysis
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum optTurbulentConvectionEnum
     pipeTurbulentDittusBoelter
     pipeTurbulentGnielinski
 End Enum
 
-''' <summary>Used in Optimization_Mod.19.vb.</summary>
+''' <summary>Used in Optimization_Mod.SetAndCheckJctCosts.vb.</summary>
 Public Enum optEnergyCostSourceEnum
     EnergyCostSourceSpecified
     EnergyCostSourceDB
 End Enum
 
-''' <summary>Used in SOLVMOD2.4.vb, WorkspaceLayers_DisplayText_ObjSelections_UC.vb.</summary>
+''' <summary>Used in SOLVMOD2.SolverOnlyArraysSetup.vb, WorkspaceLayers_DisplayText_ObjSelections_UC.vb.</summary>
 Public Enum ObjTypes
     objtypePipe
     objtypeJct
-    Branch = 1 ' NumberOfComponentTypes is indexed by junction type (SolveMod.58.vb:329-331): BRANCH 1, PUMP 17 (the JctPump list)
+    Branch = 1 ' NumberOfComponentTypes is indexed by junction type (SolveMod.ViewResults.vb:329-331): BRANCH 1, PUMP 17 (the JctPump list)
     BranchPump = 17
 End Enum
 
@@ -5471,18 +5471,18 @@ Public Enum nodeTypes
     nodeFlowKnown = 3 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (reads JFlowKnown)
 End Enum
 
-''' <summary>Used in ModelData_Mod.3.vb.</summary>
+''' <summary>Used in ModelData_Mod.FillMDPipeGrid.vb.</summary>
 Public Enum nodeTypeEnum
     nttJunction
     nttPipe
 End Enum
 
-''' <summary>Used in SolveMod.66.vb.</summary>
+''' <summary>Used in SolveMod.GeneralDataAndWarnings.vb.</summary>
 Public Enum multiscenOutputToggleEnum
     multiscenoutputtoggleRows
 End Enum
 
-''' <summary>Used in ModelData_Mod.3.vb.</summary>
+''' <summary>Used in ModelData_Mod.FillMDPipeGrid.vb.</summary>
 Public Enum jctDataTypeEnum
     jdtData
 End Enum
@@ -5493,30 +5493,30 @@ Public Enum hydproperties
     herschelbulkley
 End Enum
 
-''' <summary>Used in SOLVMOD2.2.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressibilityAndTemperature.vb.</summary>
 Public Enum flagDirectionEnum
     flagDirection1
     flagDirection2
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum fgrPipeJunctionRow
     fgrFirstDataRow = 1 ' GRD_PipeData: row 0 is the header, data from row 1
     fgrFixedRow = 0
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum fgrPctTransientType
     fgrAbsoluteTransient
     fgrRelativeTransient
 End Enum
 
-''' <summary>Used in SOLVMOD2.26.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressorDP.vb.</summary>
 Public Enum enumGammaAccuracy
     GAMMA_QUICK
 End Enum
 
-''' <summary>Used in Pump_Form.9.vb.</summary>
+''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
 Public Enum effDeratingTypeEnum
     effDeratingEffSameAsHead
     effDeratingUserSpecified
@@ -5527,25 +5527,25 @@ Public Enum eUnitSource
     compiledUnit
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum ePopup
     fgrPressurePipeCell
     fgrPopupOpen
 End Enum
 
-''' <summary>Used in Pipe_Cls.12.vb.</summary>
+''' <summary>Used in Pipe_Cls.TempMDSettings.vb.</summary>
 Public Enum ePipeDataType
     PIPE_LEVELS
     PIPE_FLANGE_NOMS
 End Enum
 
-''' <summary>Used in SOLVMOD2.27.vb.</summary>
+''' <summary>Used in SOLVMOD2.ChempakSetupAndOrificeArea.vb.</summary>
 Public Enum eJctSidePtrs
     Upstream
     Downstream
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.4.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.MaterialSizeAndFriction.vb.</summary>
 Public Enum eFlowType
     MassFlow
 End Enum
@@ -5556,7 +5556,7 @@ Public Enum eDBSheetFields
     eNumCustomDBSheets
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum eComponent
     Pump
 End Enum
@@ -5567,7 +5567,7 @@ Public Enum eClosedVlvTypeEnum
     _ClosedNeverFail
 End Enum
 
-''' <summary>Used in Optimization_Mod.19.vb.</summary>
+''' <summary>Used in Optimization_Mod.SetAndCheckJctCosts.vb.</summary>
 Public Enum costdbRefersToEnum
     RefersToSystem
     RefersToJunction
@@ -5584,9 +5584,9 @@ Public Enum complevelEnum
     complevelModerate
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum checkvalveOpenClosedEnum
-    checkvalveClosed = 1 ' the check valve's ValveState: 0 open, 1 closed (SolveMod.51.vb:744-746 closes 0 to 1), as CheckValveStateEnum
+    checkvalveClosed = 1 ' the check valve's ValveState: 0 open, 1 closed (SolveMod.SpecialJctStatus.vb:744-746 closes 0 to 1), as CheckValveStateEnum
     checkvalveOpen = 0
 End Enum
 
@@ -5595,31 +5595,31 @@ Public Enum addlosscatnameTypeEnum
     addlosscatname_Normal
 End Enum
 
-''' <summary>Used in SolveMod.21.vb.</summary>
+''' <summary>Used in SolveMod.HexDesignAlerts.vb.</summary>
 Public Enum _DisplayUnitTypeEnum
-    Time = 24 ' unit family index (Units_Mod.9.vb)
+    Time = 24 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in Output_Mod.3.vb.</summary>
+''' <summary>Used in Output_Mod.SystemInfoAndOutputLayout.vb.</summary>
 Public Enum WindowTypeEnum
     ' The window numbers of PrimaryWindowEnum, which IsAtleastOneShown's callers pass: 3 from the
-    ' Output window (SolveMod.74.vb), 2 from the Model Data window (ModelData_Mod.2.vb).
+    ' Output window (SolveMod.JctResults.vb), 2 from the Model Data window (ModelData_Mod.PipeElevationsAndJctGrid.vb).
     etvOutputEnum = 3
     etvModelDataEnum = 2
 End Enum
 
-''' <summary>Used in Pump_Form.6.vb.</summary>
+''' <summary>Used in Pump_Form.PumpConfigAndButtons.vb.</summary>
 Public Enum VariablePropertyEnum
     VariableProperty_None
     VariableProperty_FluidCurve
 End Enum
 
-''' <summary>Used in ComponentData.13.VB, ComponentData.14.vb, Pump_Form.18.vb.</summary>
+''' <summary>Used in ComponentData.SystemPropertiesStructure.vb, ComponentData.SystemPropertyParameters.vb, Pump_Form.PumpModelTabAndInertia.vb.</summary>
 Public Enum VariableProperties
-    tpgVariablePropertyDensity = 1 ' SystemData.VariableProperties 1: density from the upstream pipe (Pump_Form.20.vb:157)
+    tpgVariablePropertyDensity = 1 ' SystemData.VariableProperties 1: density from the upstream pipe (Pump_Form.FourQuadrantAndStartup.vb:157)
 End Enum
 
-''' <summary>Used in ReliefValve.12.vb.</summary>
+''' <summary>Used in ReliefValve.RateAndDataConsistency.vb.</summary>
 Public Enum ValveOpeningCs
     ValveOpening_Lift
     ValveOpening_User
@@ -5631,17 +5631,17 @@ Public Enum ValveLossEnum
     Loss_by_Coeff
 End Enum
 
-''' <summary>Used in Graphics.6.vb.</summary>
+''' <summary>Used in Graphics.SelectedJunctionVRValues.vb.</summary>
 Public Enum VRSourceEnum
     paramSourceJctParams
 End Enum
 
-''' <summary>Used in AFTGraphFunctions.3.vb, CurveFit_Form.23.vb, GSCVariable.vb and 1 more.</summary>
+''' <summary>Used in AFTGraphFunctions.GraphMainAndAxesTitles.vb, CurveFit_Form.ShowFluidPropertyData.vb, GSCVariable.vb and 1 more.</summary>
 Public Enum UnitFamilyIndex
-    Pressure = 6 ' unit family index (Units_Mod.9.vb)
+    Pressure = 6 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum TransientEvents
     MultiConditionEvent
 End Enum
@@ -5651,19 +5651,19 @@ Public Enum TransientEventOperator
     OperatorNone
 End Enum
 
-''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
 Public Enum TransientDataConstants
     valveopen
     valveclosed
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum TransientConditionConstants
     None
     Ignore
 End Enum
 
-''' <summary>Used in CommonControls.6.vb.</summary>
+''' <summary>Used in CommonControls.ControlLockingAndSelections.vb.</summary>
 Public Enum TextStyleSettings
     flexTextFlat = 0 ' = C1 stand-in TextStyleSettings
     flexTextInsetLight = 3
@@ -5674,159 +5674,159 @@ Public Enum TemperatureUnitsEnum
     Deg_R
 End Enum
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum StagnationFlag
     Stagnation
     [Static]
 End Enum
 
-''' <summary>Used in EPANetFile.3.vb.</summary>
+''' <summary>Used in EPANetFile.Export.vb.</summary>
 Public Enum SprayLossTypeSetting
     CoefficientInput
     DesignValueInput
 End Enum
 
-''' <summary>Used in AssignedFlow_Form.4.vb.</summary>
+''' <summary>Used in AssignedFlow_Form.LoadFlowData.vb.</summary>
 Public Enum SpecificJctTypeEnum
     Transient_Flow_Jct = 3 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType (assigned flow form)
 End Enum
 
 ''' <summary>Used in SolutionProgress_Form.vb.</summary>
 Public Enum SolutionMethodStyle
-    flModifiedLumped = 6 ' the lumped method run first in the user's method's place (SolveMod.49.vb:42)
+    flModifiedLumped = 6 ' the lumped method run first in the user's method's place (SolveMod.IterativeSolver.vb:42)
 End Enum
 
-''' <summary>Used in MDI_Form.14.vb.</summary>
+''' <summary>Used in MDI_Form.OptionsAndViewMenus.vb.</summary>
 Public Enum SnapToEnum
     OFF
     [ON]
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum ShowPipeOnWsp
-    HideBasic = 0 ' ShowOnWorkspace: 0 not shown, 5 shown (Pipe_Cls.11.vb:514-518)
+    HideBasic = 0 ' ShowOnWorkspace: 0 not shown, 5 shown (Pipe_Cls.FillMDGrid.vb:514-518)
     ShowBasic = 5
 End Enum
 
-''' <summary>Used in Optimization_Mod.9.vb.</summary>
+''' <summary>Used in Optimization_Mod.DBSourcesAndValidity.vb.</summary>
 Public Enum ShowInOutputEnum
     ShowBasic
 End Enum
 
-''' <summary>Used in DesignAlertMgr_Form.3.vb.</summary>
+''' <summary>Used in DesignAlertMgr_Form.AlertObjectSelection.vb.</summary>
 Public Enum SelectSpecialObjType
     ' Numbers are SelectSpecial_Form.AllowOnlyObjType codes: 2 pipes only, 1 junctions only.
     selectPipeSelection = 2
     selectNodeSelection = 1
 End Enum
 
-''' <summary>Used in JunctionCommon.13.vb.</summary>
+''' <summary>Used in JunctionCommon.JctLabelAndImage.vb.</summary>
 Public Enum ScenarioComparisonType
     CompareToClosestAncestor
 End Enum
 
-''' <summary>Used in UserOptions_Form.3.vb.</summary>
+''' <summary>Used in UserOptions_Form.PageSelectAndDefaults.vb.</summary>
 Public Enum SCADAFileTimeType
     eSCADA_LastPeriod
 End Enum
 
-''' <summary>Used in DBCreate_Cost_Form.13.vb.</summary>
+''' <summary>Used in DBCreate_Cost_Form.CostSearchAndSaveFile.vb.</summary>
 Public Enum RefersToTypeEnum
     toPipeMatlSpec = 2 ' a cost group's RefersToType: 1 junction, 2 pipe material (CostMgr.vb:1170-1198)
     toJunction = 1
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.TransientTransferAndFormEvents.vb.</summary>
 Public Enum RawDataSet_Enum
     RawDataYValue1
     RawDataYValue2
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum RENVEVIA_ProductCode
     RENVEVIA_Estimator
     RENVEVIA_Arrow
 End Enum
 
-''' <summary>Used in Graphics.8.vb.</summary>
+''' <summary>Used in Graphics.VRSettingsAndTwipConversion.vb.</summary>
 Public Enum RENVEVIAGraphImage
     NumPressureImage
 End Enum
 
-''' <summary>Used in Pump_Form.21.vb.</summary>
+''' <summary>Used in Pump_Form.GridKeysAndRecipCompressor.vb.</summary>
 Public Enum RENVEVIAEventTransientControlEnums
     TimeOnly
     ControlledPump
 End Enum
 
-''' <summary>Used in Pump.10.vb.</summary>
+''' <summary>Used in Pump.FillJctTypeMDGrid.vb.</summary>
 Public Enum PumpTransientDataIndex
     pttdcSpeed
     pttdcSuppliedPower
 End Enum
 
-''' <summary>Used in SOLVMOD2.14.vb.</summary>
+''' <summary>Used in SOLVMOD2.JctConcentrationsAndEnthalpies.vb.</summary>
 Public Enum PumpPressureTypeEnum
     CONSTANT
     QUADRATIC
 End Enum
 
-''' <summary>Used in PumpSuggestForm.5.vb, Solver3.vb.</summary>
+''' <summary>Used in PumpSuggestForm.InternetDataAndSourceOptions.vb, Solver3.vb.</summary>
 Public Enum PumpPowerType
     PercentEff
     typePumpPowerFixedEfficiency
 End Enum
 
-''' <summary>Used in SOLVMOD2.27.vb.</summary>
+''' <summary>Used in SOLVMOD2.ChempakSetupAndOrificeArea.vb.</summary>
 Public Enum PumpModeEnum
     langModeFlowHead
 End Enum
 
-''' <summary>Used in Pump.22.vb.</summary>
+''' <summary>Used in Pump.SolverDataAndCurveAdjust.vb.</summary>
 Public Enum PumpCurveFittingTypeEnum
     PumpCurveFittingTypeEquation
     PumpCurveFittingTypeRaw
 End Enum
 
-''' <summary>Used in SOLVMOD2.27.vb.</summary>
+''' <summary>Used in SOLVMOD2.ChempakSetupAndOrificeArea.vb.</summary>
 Public Enum PumpControlStateEnum
     langCtrlInitial
 End Enum
 
-''' <summary>Used in SOLVMOD2.27.vb.</summary>
+''' <summary>Used in SOLVMOD2.ChempakSetupAndOrificeArea.vb.</summary>
 Public Enum PumpControl
     langCtrlMassFlow
 End Enum
 
-''' <summary>Used in CurveFit_Form.25.vb.</summary>
+''' <summary>Used in CurveFit_Form.NonNewtonianAndInsulation.vb.</summary>
 Public Enum PropertyTypeEnum
     iInsulationPropertyConductivity
 End Enum
 
-''' <summary>Used in Valve.9.vb.</summary>
+''' <summary>Used in Valve.FillJctTypePopUp.vb.</summary>
 Public Enum PropStatusEnum
     DefStatOK
     defstatinvalid
 End Enum
 
-''' <summary>Used in SolveMod.15.vb, compared with Fluid.FluidType, where 2 and 3 are the Chempak fluid types (Fluid.ParseData: 2 To 3 premix and parametric).</summary>
+''' <summary>Used in SolveMod.TextOnlyVarsAndSolverSetup.vb, compared with Fluid.FluidType, where 2 and 3 are the Chempak fluid types (Fluid.ParseData: 2 To 3 premix and parametric).</summary>
 Public Enum ProgType
     ChilledWater = 2
     Glycol = 3
 End Enum
 
-''' <summary>Used in GraphData_Form.32.vb.</summary>
+''' <summary>Used in GraphData_Form.GenerateGraphInstructions.vb.</summary>
 Public Enum ProfilePathTypeEnum
     Dynamic
     Fixed
 End Enum
 
-''' <summary>Used in SolveMod.67.vb.</summary>
+''' <summary>Used in SolveMod.GeneralFlowBalance.vb.</summary>
 Public Enum PrimitiveValveTypeEnum
     ValveTypeVacuumBreaker
 End Enum
 
-''' <summary>Used in Branch_Form.6.vb.</summary>
+''' <summary>Used in Branch_Form.TransferBranchData.vb.</summary>
 Public Enum PressureUnitsTypeEnum
     PressureEnergy = 6
     PressureBase = 6
@@ -5837,9 +5837,9 @@ Public Enum PipeLinkTypeEnum
     PipeLinkTypeNoLink
 End Enum
 
-''' <summary>Used in Valve_Form.11.vb.</summary>
+''' <summary>Used in Valve_Form.LoadValveData.vb.</summary>
 Public Enum PipeExitType
-    exitPressure = -1 ' an exit valve stores ExitType -1 (Valve_Form.13.vb; Valve.2.vb shows -1 as "Yes")
+    exitPressure = -1 ' an exit valve stores ExitType -1 (Valve_Form.TransferValveData.vb; Valve.FillJctTypeMDGrid.vb shows -1 as "Yes")
 End Enum
 
 ''' <summary>Used in Common_Mod.vb, MDI_Form.CommandClick.vb.</summary>
@@ -5847,55 +5847,55 @@ Public Enum PathNames
     pathErrorLogs
 End Enum
 
-''' <summary>Used in CheckValveForceBalance_Form.4.vb.</summary>
+''' <summary>Used in CheckValveForceBalance_Form.CvThetaGraph.vb.</summary>
 Public Enum ParameterUnitsEnum
-    U_Angle = 37 ' unit family index (Units_Mod.9.vb)
+    U_Angle = 37 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
+''' <summary>Used in Workspace_Layers_PipeJunction_UC.SettingsLoadSave.vb.</summary>
 Public Enum ParameterFamilies
     Length
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
+''' <summary>Used in AS_Fluid_GasUC.TransferFluidData.vb.</summary>
 Public Enum ParameterCodeEnum
-    Temperature = 7 ' unit family index (Units_Mod.9.vb)
+    Temperature = 7 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in SolveMod.26.vb, SolveMod.91.vb.</summary>
+''' <summary>Used in SolveMod.PipeOptAndJctTransientOutput.vb, SolveMod.IsolatedRunsAndPumpStations.vb.</summary>
 Public Enum ParamUnitType
-    Temperature = 7 ' unit family index (Units_Mod.9.vb)
+    Temperature = 7 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.2.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.LoadAndIconImages.vb.</summary>
 Public Enum PanelTypeEnum
     costDB
 End Enum
 
-''' <summary>Used in Pump.14.vb.</summary>
+''' <summary>Used in Pump.ParseJctTypeData.vb.</summary>
 Public Enum PORSourceTypes
-    Not_Defined = -1 ' PORSourceType -1 "Not Specified" (Pump.10.vb:703-704)
+    Not_Defined = -1 ' PORSourceType -1 "Not Specified" (Pump.FillJctTypeMDGrid.vb:703-704)
 End Enum
 
-''' <summary>Used in Output_Mod.5.vb, Pipe_Cls.21.vb.</summary>
+''' <summary>Used in Output_Mod.OutputParameterLists.vb, Pipe_Cls.UpdateLabel.vb.</summary>
 Public Enum OutputParamID
     OutPipeFluidVelocity
     OutPipeMassFlow
 End Enum
 
-''' <summary>Used in SolveMod.67.vb.</summary>
+''' <summary>Used in SolveMod.GeneralFlowBalance.vb.</summary>
 Public Enum OrderMedium
     TimeValue
 End Enum
 
-''' <summary>Used in SolveMod.76.vb.</summary>
+''' <summary>Used in SolveMod.OptDebugAndArchiveRead.vb.</summary>
 Public Enum OptCtrlEnum
-    IndexOptDebug = Optimization_Mod.DOTCtrlEnum.DOTCtrlOPTDEBUG ' DOTCtrlData(19), "Print Text Debug File" (Optimization_Mod.31.vb)
+    IndexOptDebug = Optimization_Mod.DOTCtrlEnum.DOTCtrlOPTDEBUG ' DOTCtrlData(19), "Print Text Debug File" (Optimization_Mod.OptInfoAndDependentJcts.vb)
 End Enum
 
 ''' <summary>Used in GSCGoal.vb.</summary>
 Public Enum OpTypeEnum
-    OpMinEL = 3 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.2.vb:333-342): EL is <=, GT is >=
+    OpMinEL = 3 ' GoalOperator: >= 1, = 2, <= 3 (AS_GSCGoalsUC.SetupAndTransferData.vb:333-342): EL is <=, GT is >=
     OpMaxGT = 1
 End Enum
 
@@ -5906,184 +5906,184 @@ Public Enum NumComponentsEnum
     NumComponentTypes = 98
 End Enum
 
-''' <summary>Used in CurveFit_Form.17.vb.</summary>
+''' <summary>Used in CurveFit_Form.AcceptButton.vb.</summary>
 Public Enum NonRadialCompFlowTypeEnum
     FLOWTYPE_CorrectedFlow
     FLOWTYPE_NonDimensionalFlow
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.2.vb.</summary>
+''' <summary>Used in AS_Fluid_GasUC.TransferFluidData.vb.</summary>
 Public Enum MixtureFractionUnits
     MixtureMassFraction = 1 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
     MixtureMoleFraction = 2
 End Enum
 
-''' <summary>Used in EPANetFile.3.vb.</summary>
+''' <summary>Used in EPANetFile.Export.vb.</summary>
 Public Enum LiquidSurfTypeSetting
     Absolute
 End Enum
 
-''' <summary>Used in SOLVMOD2.36.vb.</summary>
+''' <summary>Used in SOLVMOD2.ExpansibilityAndDataTypes.vb.</summary>
 Public Enum LegChokeStatusEnum
     legChokeStatusUpstreamChoked
 End Enum
 
-''' <summary>Used in HeatExchanger_Form.3.vb.</summary>
+''' <summary>Used in HeatExchanger_Form.ArrangeFormAndTubeData.vb.</summary>
 Public Enum JunctionCopyType
     jccomplete
 End Enum
 
-''' <summary>Used in SolveMod.27.vb.</summary>
+''' <summary>Used in SolveMod.JctAndPipePressureDrop.vb.</summary>
 Public Enum JctSolutionStatusEnum
-    jctsolutionstatusError = 8 ' the lowest closed-side SolutionStatus: the solver writes 0, 8, 9 and 10 (SolveMod.63.vb, SolveMod.47.vb) and InOutJctPress/InOutJctTemp flag 8, 9 and 10 as no solution (SolveMod.36.vb); as SolutionStatusEnum.JctIsBad
+    jctsolutionstatusError = 8 ' the lowest closed-side SolutionStatus: the solver writes 0, 8, 9 and 10 (SolveMod.LegStatusAndTempRange.vb, SolveMod.LegPressuresAndModelStatus.vb) and InOutJctPress/InOutJctTemp flag 8, 9 and 10 as no solution (SolveMod.InOutJctPressAndTemp.vb); as SolutionStatusEnum.JctIsBad
     jctsolutionstatusNotSolved = 1 ' its generated number, kept: 1 followed 0 before jctsolutionstatusError took 8
 End Enum
 
-''' <summary>Used in SolveMod.39.vb.</summary>
+''' <summary>Used in SolveMod.FluidOutputVars.vb.</summary>
 Public Enum JctOutputTypeEnum
     JctOutputType_ConcentrationMassBased
     JctOutputType_ConcentrationMoleBased
 End Enum
 
-''' <summary>Used in SOLVMOD2.31.vb.</summary>
+''' <summary>Used in SOLVMOD2.CvKvFromK.vb.</summary>
 Public Enum JctModelStatusEnum
     JctValveTypeTable
     JctControlValveClosed
 End Enum
 
-''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum JctLossCurvesEnum
     LinearLoss
     NonlinearLoss
 End Enum
 
-''' <summary>Used in Workspace_Form.8.vb.</summary>
+''' <summary>Used in Workspace_Form.SplitPipeAndObjectClicks.vb.</summary>
 Public Enum JctIONumEnum
     cJctElevationOut
     cJctElevationIn
 End Enum
 
-''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum JReliefValveRemoteTypeEnum
     RemoteIsInlet
     RemoteIsOutlet
 End Enum
 
-''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum JReliefValvePressureTypeEnum
     Pressure_Head
     Pressure
 End Enum
 
-''' <summary>Used in Optimization_Mod.18.vb.</summary>
+''' <summary>Used in Optimization_Mod.UpdateObjectiveAndVariables.vb.</summary>
 Public Enum ImpellerType
     ImpellerRatio
     ImpellerSize
 End Enum
 
-''' <summary>Used in Pipe_Form.5.vb.</summary>
+''' <summary>Used in Pipe_Form.ButtonsAndFrictionCombos.vb.</summary>
 Public Enum HTResistanceNameEnum
     buriedPipe_Soil
 End Enum
 
-''' <summary>Used in SolveMod.35.vb.</summary>
+''' <summary>Used in SolveMod.HeatTransferCoefficients.vb.</summary>
 Public Enum HTConductivitySourceTypeEnum
     UseConstantValue
 End Enum
 
-''' <summary>Used in OutputControl_Form.12.vb.</summary>
+''' <summary>Used in OutputControl_Form.ControlFormatAndSelectButtons.vb.</summary>
 Public Enum GuidesDBSections
     OutputPreferences
 End Enum
 
-''' <summary>Used in RENVEVIAGraphFunctions.7.vb.</summary>
+''' <summary>Used in AFTGraphFunctions.SinglePumpCurves.vb.</summary>
 Public Enum GraphDetachments
     PumpStation
 End Enum
 
-''' <summary>Used in Output_Form.3.vb.</summary>
+''' <summary>Used in Output_Form.ExcelExportMenuWording.vb.</summary>
 Public Enum GoalObjTypes
     GroupSumObj
     GroupMaxMinObj
 End Enum
 
-''' <summary>Used in SolveMod.87.vb.</summary>
+''' <summary>Used in SolveMod.GeneralGSCVariables.vb.</summary>
 Public Enum GSCJunctParamTypeEnum
     gscJunctionPressure
 End Enum
 
-''' <summary>Used in MDI_Form.23.vb.</summary>
+''' <summary>Used in MDI_Form.AutoSaveAndSpecialConditions.vb.</summary>
 Public Enum FromOrToEnum
     toEdit
 End Enum
 
-''' <summary>Used in AS_ToleranceUC.vb, Bend_Form.2.vb.</summary>
+''' <summary>Used in AS_ToleranceUC.vb, Bend_Form.CommonJunctionFormInterface.vb.</summary>
 Public Enum FormStyleEnum
     IterationsStyle
     enumAFTFormStyleSpecial
 End Enum
 
-''' <summary>Used in TransientOutputFile.7.vb.</summary>
+''' <summary>Used in TransientOutputFile.WriteParamOrderAndDesc.vb.</summary>
 Public Enum FluidDataSource
-    Library = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.2.vb:290-307)
+    Library = 2 ' FileFluidSource (FluidType) as the file's reader takes it: 2 one record per fluid ID, 6 three (TransientOutputFile.ReadParamOrderAndDesc.vb:290-307)
     Refrigerants = 6
 End Enum
 
-''' <summary>Used in SOLVMOD2.29.vb.</summary>
+''' <summary>Used in SOLVMOD2.OrificeKFactorAndJctDP.vb.</summary>
 Public Enum FlowUnitType
     FlowVolumetric
     FlowMassRate
 End Enum
 
-''' <summary>Used in MDI_Form.14.vb.</summary>
+''' <summary>Used in MDI_Form.OptionsAndViewMenus.vb.</summary>
 Public Enum FlowSpecEnum
     MASS_FLOW
     VOLUME_FLOW
 End Enum
 
-''' <summary>Used in Branch_Form.6.vb.</summary>
+''' <summary>Used in Branch_Form.TransferBranchData.vb.</summary>
 Public Enum FlowRateUnitsTypeEnum
     FlowRateVolumetric
     FlowRateMass
 End Enum
 
-''' <summary>Used in Optimization_Mod.18.vb.</summary>
+''' <summary>Used in Optimization_Mod.UpdateObjectiveAndVariables.vb.</summary>
 Public Enum FlowControlEnum
     FixedFlow
     ControlMethod
 End Enum
 
-''' <summary>Used in Scenario.2.vb.</summary>
+''' <summary>Used in Scenario.DataAccessAndArchive.vb.</summary>
 Public Enum FilePathFlag
     DemoFolder
     ModelsFolder
 End Enum
 
-''' <summary>Used in Orifice_Form.6.vb.</summary>
+''' <summary>Used in Orifice_Form.LoadOrificeData.vb.</summary>
 Public Enum ExitTypeEnum
-    ' Orifice.ExitType: -1 for an exit orifice and 0 in line, as Orifice_Form.7.vb:160/181 store it
-    ' and Orifice.vb and SOLVMOD2.20.vb compare it.
+    ' Orifice.ExitType: -1 for an exit orifice and 0 in line, as Orifice_Form.TransferAndUnloadOrificeData.vb:160/181 store it
+    ' and Orifice.vb and SOLVMOD2.KJctAndReliefValveCv.vb compare it.
     pressureExit = -1
 End Enum
 
-''' <summary>Used in AFTAPI.2.vb, ASME97Steam_Mod.3.vb, ActionSet.vb and 21 more. Each member's name ends in its number.</summary>
+''' <summary>Used in AFTAPI.ScenarioCommandsAndModelXml.vb, ASME97Steam_Mod.PropertyCalculation.vb, ActionSet.vb and 21 more. Each member's name ends in its number.</summary>
 Public Enum ErrorCode
     REFPROP_Fluid_Files_Not_Found_5 = 5
     REFPROP_Cannot_Be_Used_304 = 304
 End Enum
 
-''' <summary>Used in Pipe_Form.17.vb.</summary>
+''' <summary>Used in Pipe_Form.LoadHeatTransferData.vb.</summary>
 Public Enum EnumAirWater
     iAir
     iWater
 End Enum
 
-''' <summary>Used in SolveMod.23.vb.</summary>
+''' <summary>Used in SolveMod.SolverLegSetup.vb.</summary>
 Public Enum EndPointStateEnum
     Normal
 End Enum
 
-''' <summary>Used in DBManage_Material_Form.3.vb.</summary>
+''' <summary>Used in DBManage_Material_Form.InsulationEditAndItemDelete.vb.</summary>
 Public Enum EDataType
     Length
 End Enum
@@ -6101,51 +6101,51 @@ Public Enum DifferenceMethodStyle
     DIFFERENCE_ABSOLUTE
 End Enum
 
-''' <summary>Used in HeatExchanger.12.vb.</summary>
+''' <summary>Used in HeatExchanger.ScenarioDataAndDefaults.vb.</summary>
 Public Enum DeviceTypeEnum
     JunctionDeviceType
 End Enum
 
-''' <summary>Used in Orifice_Form.6.vb.</summary>
+''' <summary>Used in Orifice_Form.LoadOrificeData.vb.</summary>
 Public Enum DefinedAreaEnum
     definedAreaUnitArea
     definedAreaUnitDiameter
 End Enum
 
-''' <summary>Used in VisualReportControl_Form.8.vb.</summary>
+''' <summary>Used in VisualReportControl_Form.VisualOptionsAndColorEdit.vb.</summary>
 Public Enum DbElementTypeEnum
     DBEleVRPref
 End Enum
 
-''' <summary>Used in Output_Mod.3.vb.</summary>
+''' <summary>Used in Output_Mod.SystemInfoAndOutputLayout.vb.</summary>
 Public Enum DatabasesEnum
     Core
     RefProp
 End Enum
 
-''' <summary>Used in Optimization_Mod.18.vb.</summary>
+''' <summary>Used in Optimization_Mod.UpdateObjectiveAndVariables.vb.</summary>
 Public Enum DOTMethodEnum
     DOTGA
 End Enum
 
-''' <summary>Used in VisualReportControl_Form.8.vb.</summary>
+''' <summary>Used in VisualReportControl_Form.VisualOptionsAndColorEdit.vb.</summary>
 Public Enum DBState
     nYes
     nNo
 End Enum
 
-''' <summary>Used in Scenario.17.vb.</summary>
+''' <summary>Used in Scenario.SysPropsAndFileWrites.vb.</summary>
 Public Enum DBDataTypesEnum
     FluidTypeCP
     FluidTypeOSM
 End Enum
 
-''' <summary>Used in SolveMod.17.vb.</summary>
+''' <summary>Used in SolveMod.PipeDesignAlerts.vb.</summary>
 Public Enum CustomUnitsType
-    Time = 24 ' unit family index (Units_Mod.9.vb)
+    Time = 24 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in SOLVMOD2.30.vb.</summary>
+''' <summary>Used in SOLVMOD2.SonicAndValveCvFlow.vb.</summary>
 Public Enum CurveFitTypeCP
     ' Fluid.SpecificHeatCurveFitType codes (curvefittypeEnums): -3 the fluid polynomial, 2 the raw
     ' data interpolation that Fluid.vb:1673 also reads from RawDataSet.
@@ -6153,28 +6153,28 @@ Public Enum CurveFitTypeCP
     BRANDING = 2
 End Enum
 
-''' <summary>Used in FileIO_Mod.21.vb.</summary>
+''' <summary>Used in FileIO_Mod.ExcelExportValues.vb.</summary>
 Public Enum CurrentPathTypeEnum
-    ChempakFileLoc = 9 ' PathObj(9) = Chempak data path (FileIO_Mod.7.vb); FindPathToFile StartingIndex normally 1
+    ChempakFileLoc = 9 ' PathObj(9) = Chempak data path (FileIO_Mod.GlobalPathSetup.vb); FindPathToFile StartingIndex normally 1
     CurrentPath = 1
 End Enum
 
-''' <summary>Used in Spray.7.vb.</summary>
+''' <summary>Used in Spray.JctTypeDataParseAndBuild.vb.</summary>
 Public Enum CurrencyParamNumbers
-    kTimeTransient = 24 ' unit family index (Units_Mod.9.vb)
+    kTimeTransient = 24 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in SolveMod.92.vb.</summary>
+''' <summary>Used in SolveMod.AppliedStandards.vb.</summary>
 Public Enum CostTypeEnum
     TotalCost
 End Enum
 
-''' <summary>Used in RENVEVIAGraphFunctions.6.vb.</summary>
+''' <summary>Used in AFTGraphFunctions.SinglePumpSystemCurve.vb.</summary>
 Public Enum CopyWhat
     EverySolverProperty
 End Enum
 
-''' <summary>Used in GlobalEdit_Pipe_Form.5.vb.</summary>
+''' <summary>Used in GlobalEdit_Pipe_Form.PipeListAndSelection.vb.</summary>
 Public Enum CopyObjectTypeEnum
     CopyObjectTypeDesignTypical
 End Enum
@@ -6184,45 +6184,45 @@ Public Enum CopyMeFlags
     ciDerivedData
 End Enum
 
-''' <summary>Used in RENVEVIAGraphFunctions.6.vb.</summary>
+''' <summary>Used in AFTGraphFunctions.SinglePumpSystemCurve.vb.</summary>
 Public Enum ControlValveEnum
     CV_FULLY_OPEN
     CV_NEVER_FAIL
 End Enum
 
-''' <summary>Used in SolveMod.8.vb.</summary>
+''' <summary>Used in SolveMod.JctOutputVarsSpecial.vb.</summary>
 Public Enum ControlModeEnum
     ctrlmodePRV
 End Enum
 
-''' <summary>Used in Pipe_Cls.8.vb.</summary>
+''' <summary>Used in Pipe_Cls.ChangePipeParams.vb.</summary>
 Public Enum ConductivityModelSourceTypes
     ctUserEntered
 End Enum
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum ConditionOperator
     Onset
 End Enum
 
-''' <summary>Used in Pipe_Form.4.vb.</summary>
+''' <summary>Used in Pipe_Form.ExternalConvectionAndTabChecks.vb.</summary>
 Public Enum CondApproxIndex
     pipeConduct = 1 ' material curve-fit index 1 = conductivity
 End Enum
 
-''' <summary>Used in Workspace_Mod.11.vb.</summary>
+''' <summary>Used in Workspace_Mod.MergeModel.vb.</summary>
 Public Enum CompTypes
     cJPUMP = 17 ' compared with .JctType, then reads .JPump: JunctionTypeEnum.PUMP
 End Enum
 
-''' <summary>Used in Spray_Form.7.vb.</summary>
+''' <summary>Used in Spray_Form.ArrangeAndTransientGrids.vb.</summary>
 Public Enum ColNo
-    K_Value_Pipe = 3 ' GRD_PipeData: 0 pipe, 1 dir. (read-only), 2 K in, 3 K out (Spray_Form.6.vb); 4 = designer's fifth column
+    K_Value_Pipe = 3 ' GRD_PipeData: 0 pipe, 1 dir. (read-only), 2 K in, 3 K out (Spray_Form.TransferSprayData.vb); 4 = designer's fifth column
     DiameterPipe = 2
     PipeInletHeight = 4
 End Enum
 
-''' <summary>Used in SolveMod.57.vb.</summary>
+''' <summary>Used in SolveMod.UpdateFlowsAndPressures.vb.</summary>
 Public Enum ChokeStatusEnum
     CheckValveForwardFlow
 End Enum
@@ -6233,29 +6233,29 @@ Public Enum ChempakErrFlags
     UserTempAboveRange
 End Enum
 
-''' <summary>Used in TransferPipeLayout_Form.9.vb.</summary>
+''' <summary>Used in TransferPipeLayout_Form.PlaceJunction.vb.</summary>
 Public Enum BaseTank_TankTypeEnum
     Infinite
     Round
 End Enum
 
-''' <summary>Used in TransferPipeLayout_Form.9.vb.</summary>
+''' <summary>Used in TransferPipeLayout_Form.PlaceJunction.vb.</summary>
 Public Enum BaseJunction_FlowTypeEnum
     FlowVolume
 End Enum
 
-''' <summary>Used in AreaChange.vb, Bend.vb, CheckValve.9.vb and 30 more.</summary>
+''' <summary>Used in AreaChange.vb, Bend.vb, CheckValve.CopyAndPropertyChecks.vb and 30 more.</summary>
 Public Enum BaseAreaType
     UserSpecified
     UserSpecifiedPerTube
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum BalanceToggle
     _True
 End Enum
 
-''' <summary>Used in AnalysisSetup_Form.8.vb.</summary>
+''' <summary>Used in AnalysisSetup_Form.SameAsParentAndSectionViews.vb.</summary>
 Public Enum ApplicationNumber
     IPT
     CAV
@@ -6267,21 +6267,21 @@ Public Enum AppTypeEnum
     AppTypeValidate
 End Enum
 
-''' <summary>Used in AnalysisSetup/PulsationData.vb, AnalysisSetup_Form.2.vb, AnalysisSetup_Form.3.vb and 1 more.</summary>
+''' <summary>Used in AnalysisSetup/PulsationData.vb, AnalysisSetup_Form.Initialization.vb, AnalysisSetup_Form.LoadCloseAndAccordionClicks.vb and 1 more.</summary>
 Public Enum App
     DHTR
     RC
 End Enum
 
-''' <summary>Used in AS_EnvironmentalProperties_GasUC.vb, Output_Mod.3.vb.</summary>
+''' <summary>Used in AS_EnvironmentalProperties_GasUC.vb, Output_Mod.SystemInfoAndOutputLayout.vb.</summary>
 Public Enum AccelerationSourceEnum
-    LinearAcceleration = 0 ' AccelerationSource: 0 gravitational, 1 rotational (AS_Fluid_GasUC.2.vb:291-294), as acceleration
+    LinearAcceleration = 0 ' AccelerationSource: 0 gravitational, 1 rotational (AS_Fluid_GasUC.TransferFluidData.vb:291-294), as acceleration
     RotationalAcceleration = 1
     accel_gravitational = 0
     accel_rotational = 1
 End Enum
 
-''' <summary>Used in Tank_Form.7.vb.</summary>
+''' <summary>Used in Tank_Form.LoadTankData.vb.</summary>
 Public Enum AbsoluteTransientConstants
     AbsoluteValues
     RelativeValues
@@ -6293,24 +6293,24 @@ Public Enum AFTLanguageEnum
     LANGUAGE_GERMAN
 End Enum
 
-''' <summary>Used in Venturi_Form.6.vb.</summary>
+''' <summary>Used in Venturi_Form.TransferVenturiData.vb.</summary>
 Public Enum AFTImageListIndexEnum
     iatButton_YellowCheckbox
     iatRedX
 End Enum
 
-''' <summary>Used in Graphics.2.vb.</summary>
+''' <summary>Used in Graphics.GraphDataTextAndVRLabels.vb.</summary>
 Public Enum AFTDiagramLayers
     VisualReport
 End Enum
 
-''' <summary>Used in Graphics.8.vb.</summary>
+''' <summary>Used in Graphics.VRSettingsAndTwipConversion.vb.</summary>
 Public Enum AFTAPINumbers
     AFTimpulse
     AFTpowerVB
 End Enum
 
-''' <summary>Used in Junction_Mod.9.vb, SolveMod.76.vb, SolveMod.92.vb and 2 more.</summary>
+''' <summary>Used in Junction_Mod.EquationImageAndFinalXfer.vb, SolveMod.OptDebugAndArchiveRead.vb, SolveMod.AppliedStandards.vb and 2 more.</summary>
 Public Enum modelstatusEnum
     Undefined
     intStatusOK
@@ -6320,7 +6320,7 @@ Public Enum modelstatusEnum
     modelPerfectlyTransparent
 End Enum
 
-''' <summary>Used in Bend_Form.7.vb, HeatExchanger.11.vb, Pipe_Cls.5.vb and 1 more.</summary>
+''' <summary>Used in Bend_Form.ControlEventsAndValidation.vb, HeatExchanger.JctPropertiesOK.vb, Pipe_Cls.FillEditGrid.vb and 1 more.</summary>
 Public Enum roughnessTypeEnum
     rtABSOLUTE = 0 ' the stored roughness codes, as Pipe_Cls.RoughnessTypeEnum (Pipe_Cls.RoughnessType.vb)
     rtRELATIVE = 1
@@ -6330,13 +6330,13 @@ Public Enum roughnessTypeEnum
     rtASBESTOS = 5
     rtGLASS = 6
     rtCONSTANT_RESISTANCE = 10
-    Roughness_Table = 3 ' Hazen-Williams: the fitting tables take the pipe's C where RoughnessType is 3 (Valve_Cls_A.vb, Valve.10.vb)
+    Roughness_Table = 3 ' Hazen-Williams: the fitting tables take the pipe's C where RoughnessType is 3 (Valve_Cls_A.vb, Valve.LossFactorAndMultipliers.vb)
     roughnessTypeADIP = 3
     UserEquivSandRough = 10
     UserFriction = 11
 End Enum
 
-''' <summary>Used in Optimization_Mod.7.vb, SolveMod.78.vb, SolveMod.84.vb.</summary>
+''' <summary>Used in Optimization_Mod.CheckModelSetupNonCritical.vb, SolveMod.TransientUpdate.vb, SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum ControlValveTypeEnum
     PressureDrop
     pressureupstreamstatic
@@ -6348,35 +6348,35 @@ Public Enum ControlValveTypeEnum
     CheckValve
 End Enum
 
-''' <summary>Used in PumpSuggestForm.3.vb, SOLVMOD2.14.vb, SolveMod.35.vb.</summary>
+''' <summary>Used in PumpSuggestForm.SourceDBAndPumpArray.vb, SOLVMOD2.JctConcentrationsAndEnthalpies.vb, SolveMod.HeatTransferCoefficients.vb.</summary>
 Public Enum pumpFlowTypeEnum
     LINEAR
     MASSFLOW
     PumpFlowTypeMass
-    Volume = 0 ' RunoutFlowType: ParameterData.FlowType, 0 volume (FLOWTYPE_VOL_FLOW), 1 mass (Pump_Form.6.vb:222)
+    Volume = 0 ' RunoutFlowType: ParameterData.FlowType, 0 volume (FLOWTYPE_VOL_FLOW), 1 mass (Pump_Form.PumpConfigAndButtons.vb:222)
 End Enum
 
-''' <summary>Used in SolveMod.67.vb.</summary>
+''' <summary>Used in SolveMod.GeneralFlowBalance.vb.</summary>
 Public Enum measurementtypeenum
-    massflowMeas = 5 ' unit family index (Units_Mod.9.vb)
+    massflowMeas = 5 ' unit family index (Units_Mod.UnitArraySetup.vb)
     volflowMeas = 4
     TimeMeas = 24
 End Enum
 
-''' <summary>Used in Dialog_Mod.10.vb, Dialog_Mod.6.vb, FileIO_Mod.19.vb and 2 more.</summary>
+''' <summary>Used in Dialog_Mod.SetupNeededModules.vb, Dialog_Mod.SavePrintAndToolboxPrefs.vb, FileIO_Mod.BackupAndActivateModules.vb and 2 more.</summary>
 Public Enum demotypeEnum
-    Demo1 = 1 ' DemoType 0 = not a demo (AutoSave.vb, FileIO_Mod.17.vb)
+    Demo1 = 1 ' DemoType 0 = not a demo (AutoSave.vb, FileIO_Mod.INIControlsAndMDPrefRead.vb)
     noDemo = 0
     demoNone = 0
-    ' Save As refreshes the caption and recent files for these two (Dialog_Mod.6.vb); CheckDemoFileSave
+    ' Save As refreshes the caption and recent files for these two (Dialog_Mod.SavePrintAndToolboxPrefs.vb); CheckDemoFileSave
     ' refuses DemoType 1, 3 and 4 before that, so the two that reach it are 0 (the full program,
-    ' Version.vb) and 2 (Demo Option 2, which saves: SolveMod.5.vb, SOLVMOD2.3.vb).
+    ' Version.vb) and 2 (Demo Option 2, which saves: SolveMod.SolverPreprocessing.vb, SOLVMOD2.TransferJctResultsToPipe.vb).
     arrowDemoType = 0
     arrowAcedDemoType = 2
     DemoType_None = 0
 End Enum
 
-''' <summary>Used in CheckValve.10.vb, SolveMod.15.vb.</summary>
+''' <summary>Used in CheckValve.ScenarioDataAndDefaults.vb, SolveMod.TextOnlyVarsAndSolverSetup.vb.</summary>
 Public Enum AppEnum
     Wave
     PreWave
@@ -6385,14 +6385,14 @@ Public Enum AppEnum
     applVisualHammer
 End Enum
 
-''' <summary>Used in AS_SolutionMethodUC.4.vb, ComponentData.11.vb.</summary>
+''' <summary>Used in AS_SolutionMethodUC.TransferSolutionData.vb, ComponentData.SystemAndWorkspaceDefaults.vb.</summary>
 Public Enum relaxationtypeEnum
-    relaxationtypeDefault = 0 ' RelaxationType: 0 automatic, 1 fixed (AS_SolutionMethodUC.3.vb:243-252, AS_IterationsUC.vb:517-519)
+    relaxationtypeDefault = 0 ' RelaxationType: 0 automatic, 1 fixed (AS_SolutionMethodUC.LoadSolutionData.vb:243-252, AS_IterationsUC.vb:517-519)
     AutomaticRelax = 0
     FixedRelax = 1
 End Enum
 
-''' <summary>Used in SOLVMOD2.12.vb, SOLVMOD2.5.vb.</summary>
+''' <summary>Used in SOLVMOD2.DependentFlowUpdates.vb, SOLVMOD2.SprayJctAndSaturationTemp.vb.</summary>
 Public Enum ReliefTypeEnum
     objVACUUM
     objBUCKLINGPIN
@@ -6409,37 +6409,37 @@ Public Enum zRelaxationEnum
     relaxationAutomatic
 End Enum
 
-''' <summary>Used in CheckValve.10.vb.</summary>
+''' <summary>Used in CheckValve.ScenarioDataAndDefaults.vb.</summary>
 Public Enum verifyParamEnum
     Efficiency_RTT
 End Enum
 
-''' <summary>Used in MDI_Form.14.vb.</summary>
+''' <summary>Used in MDI_Form.OptionsAndViewMenus.vb.</summary>
 Public Enum varPrpsEnum
     ONE_VAR_ENABLED = 1 ' SystemData.VariableProperties 1 and up vary the properties (fluidVariablePropertiesEnum)
 End Enum
 
-''' <summary>Used in Graphics.8.vb.</summary>
+''' <summary>Used in Graphics.VRSettingsAndTwipConversion.vb.</summary>
 Public Enum transParamGroupEnum
-    transParamGroupPressureStatic = 6 ' unit family index (Units_Mod.9.vb)
+    transParamGroupPressureStatic = 6 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in SolveMod.28.vb.</summary>
+''' <summary>Used in SolveMod.KFactorsAndKnownFlows.vb.</summary>
 Public Enum specialConditionWH
     specialwhInStraightPipe
 End Enum
 
-''' <summary>Used in SolveMod.16.vb.</summary>
+''' <summary>Used in SolveMod.TransientEvents.vb.</summary>
 Public Enum scPaths
     scPath_DBOutputOnly
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum reliefValveClosingType
     ManualClose
 End Enum
 
-''' <summary>Used in SizingMethodAdvancedOptions_UC.5.vb.</summary>
+''' <summary>Used in SizingMethodAdvancedOptions_UC.LockAndParticleSwarmInputs.vb.</summary>
 Public Enum optPanelEnum
     PanelAdvancedOptions
 End Enum
@@ -6449,7 +6449,7 @@ Public Enum objJctTypesEnum
     objJctTypePump = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
-''' <summary>Used in SolveMod.73.vb.</summary>
+''' <summary>Used in SolveMod.GeneralValveData.vb.</summary>
 Public Enum multiscendispTypeEnum
     multiscendispTypeMergeRows
 End Enum
@@ -6459,44 +6459,44 @@ Public Enum modeCodeEnum
     ModelChempakTable
 End Enum
 
-''' <summary>Used in SolveMod.51.vb.</summary>
+''' <summary>Used in SolveMod.SpecialJctStatus.vb.</summary>
 Public Enum jOpeningTypeEnum
     Popping
 End Enum
 
-''' <summary>Used in Graph_UC.7.vb.</summary>
+''' <summary>Used in Graph_UC.PaintOverlays.vb.</summary>
 Public Enum i_ScenarioType
     ACAScenario
 End Enum
 
-''' <summary>Used in JunctionCommon.5.vb, Pipe_Cls.30.vb, Pipe_Cls.9.vb.</summary>
+''' <summary>Used in JunctionCommon.CdASolverAndCostInfo.vb, Pipe_Cls.SolverValuesAndDesignAlerts.vb, Pipe_Cls.SolverSetupAndPipeArea.vb.</summary>
 Public Enum gscVarTYPE
     gscVarType_pipeIntRes
 End Enum
 
-''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+''' <summary>Used in GlobalEdit_Pipe_Form.GridChangeEdit.vb.</summary>
 Public Enum geFluidInternalHeatTransferCoefficientMode
     Automatically_Computed
 End Enum
 
-''' <summary>Used in GlobalEdit_Pipe_Form.4.vb.</summary>
+''' <summary>Used in GlobalEdit_Pipe_Form.GridChangeEdit.vb.</summary>
 Public Enum geEditGridChangeType
     Replace_Data
 End Enum
 
-''' <summary>Used in Optimization_Mod.9.vb.</summary>
+''' <summary>Used in Optimization_Mod.DBSourcesAndValidity.vb.</summary>
 Public Enum gJctTypeEnum
     PUMP = 17 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum fgrPressureRow
     Flow_In_K_value
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.5.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.JunctionDataLoading.vb.</summary>
 Public Enum fgrPipeJunctionCol
-    colAllPipes = 0 ' GRD_PipeData columns: 0 Pipe, 1 Dir., 2 K in, 3 K out (AssignedPressure_Form.5.vb); 4 = designer's fifth column
+    colAllPipes = 0 ' GRD_PipeData columns: 0 Pipe, 1 Dir., 2 K in, 3 K out (AssignedPressure_Form.JunctionDataLoading.vb); 4 = designer's fifth column
     colInKValue = 2
     colOutKValue = 3
     colElevation = 4
@@ -6517,27 +6517,27 @@ Public Enum enumJunctionTypes
     JctTypeSpray = 16 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
-''' <summary>Used in SOLVMOD2.26.vb.</summary>
+''' <summary>Used in SOLVMOD2.CompressorDP.vb.</summary>
 Public Enum enumGammaSource
     GAMMA_FROM_USER
 End Enum
 
-''' <summary>Used in ReliefValve_Form.16.vb.</summary>
+''' <summary>Used in ReliefValve_Form.RateLimitsAndDesignAlerts.vb.</summary>
 Public Enum enumDesignAlertCategories
     JunctionData
 End Enum
 
-''' <summary>Used in ReliefValve_Form.16.vb.</summary>
+''' <summary>Used in ReliefValve_Form.RateLimitsAndDesignAlerts.vb.</summary>
 Public Enum enuTreeViewData
     Junction
 End Enum
 
-''' <summary>Used in Valve_Form.12.vb.</summary>
+''' <summary>Used in Valve_Form.GenericValvesAndNewJct.vb.</summary>
 Public Enum en_ValveMethod
     GenericHandbookLoss
 End Enum
 
-''' <summary>Used in Venturi_Form.6.vb.</summary>
+''' <summary>Used in Venturi_Form.TransferVenturiData.vb.</summary>
 Public Enum elevSpecEnum
     elevSpecNotTagged
 End Enum
@@ -6547,60 +6547,60 @@ Public Enum ecHeatExchangerTypeEnum
     FiredPipeline
 End Enum
 
-''' <summary>Used in CurveFit_Form.20.vb.</summary>
+''' <summary>Used in CurveFit_Form.ShowPumpData.vb.</summary>
 Public Enum eUnitStatus
     Active
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eTransientDependentType
     eTDTStatic
 End Enum
 
-''' <summary>Used in Junction_Mod.11.vb.</summary>
+''' <summary>Used in Junction_Mod.BaseAreaRatioAndMultipliers.vb.</summary>
 Public Enum eSpecialOutputFlags
     IncludeVerifiedYColumn
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eSameAsHead
     eOtherDerateType
 End Enum
 
-''' <summary>Used in Valve_Form.17.vb.</summary>
+''' <summary>Used in Valve_Form.TransientAndCostOptions.vb.</summary>
 Public Enum eRENVEVIAApp
     RENVEVIA_Fathom
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum ePumpTypes
     ptPositiveDisplacement
 End Enum
 
-''' <summary>Used in Optimization_Mod.11.vb.</summary>
+''' <summary>Used in Optimization_Mod.PipeConstraintOutput.vb.</summary>
 Public Enum ePipeStatus
     passedconstraint
 End Enum
 
-''' <summary>Used in Optimization_Mod.11.vb.</summary>
+''' <summary>Used in Optimization_Mod.PipeConstraintOutput.vb.</summary>
 Public Enum ePipeSpecialCondition
     closed
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum ePipeResistances
     BuriedAndExposed
     BuriedOnly
 End Enum
 
-''' <summary>Used in Valve_Form.14.vb.</summary>
+''' <summary>Used in Valve_Form.OpenPctAndTransientTransfer.vb.</summary>
 Public Enum eParametersEnum
-    Time = 24 ' unit family index (Units_Mod.9.vb)
+    Time = 24 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum eParameterSimpleType
-    HeatTransferCoeff = 17 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
+    HeatTransferCoeff = 17 ' unit family index (Units_Mod.UnitArraySetup.vb: 24 Time, 17 Convection Coefficient)
 End Enum
 
 ''' <summary>Used in UniquePipe.vb.</summary>
@@ -6608,12 +6608,12 @@ Public Enum ePROPERTY
     Density
 End Enum
 
-''' <summary>Used in SizingDesignRequirements_UC.10.vb.</summary>
+''' <summary>Used in SizingDesignRequirements_UC.RenameAndCheckboxes.vb.</summary>
 Public Enum eOptimizationPanels
     DesignRequirements
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eLinkType
     Local
 End Enum
@@ -6623,52 +6623,52 @@ Public Enum eJunction
     Pump
 End Enum
 
-''' <summary>Used in Optimization_Mod.11.vb.</summary>
+''' <summary>Used in Optimization_Mod.PipeConstraintOutput.vb.</summary>
 Public Enum eGeometry
     ductrectangular
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eFourQuadDataAngleType
     eAlphaDegreesVoidFraction
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
 Public Enum eFormNumber
     AnalysisSetupForm
 End Enum
 
-''' <summary>Used in SOLVMOD2.33.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipeAxialPointGrid.vb.</summary>
 Public Enum eFluidPositions
     PRIMARY_FLUID
 End Enum
 
-''' <summary>Used in SOLVMOD2.33.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipeAxialPointGrid.vb.</summary>
 Public Enum eFluidDatabaseType
     USER_SPECIFIED
 End Enum
 
-''' <summary>Used in CheckValve_Form.7.vb.</summary>
+''' <summary>Used in CheckValve_Form.LoadCheckValveData.vb.</summary>
 Public Enum eDAVersion
     NewStyle
 End Enum
 
-''' <summary>Used in Pipe_Form.15.vb.</summary>
+''' <summary>Used in Pipe_Form.HeatTransferGridSetup.vb.</summary>
 Public Enum eConductivityOrFouling
     Conductivity
 End Enum
 
-''' <summary>Used in WorkspaceLayers_ColorMap_Form.4.vb.</summary>
+''' <summary>Used in WorkspaceLayers_ColorMap_Form.ColorMapParamList.vb.</summary>
 Public Enum eCavitationModel
     DiscreteIncremental
 End Enum
 
-''' <summary>Used in CheckValve_Form.7.vb.</summary>
+''' <summary>Used in CheckValve_Form.LoadCheckValveData.vb.</summary>
 Public Enum eBaseAreaType
     User
 End Enum
 
-''' <summary>Used in Pump.11.vb.</summary>
+''' <summary>Used in Pump.MDParameterValue.vb.</summary>
 Public Enum eAbsoluteTimeType
     eATStartTime
 End Enum
@@ -6678,72 +6678,72 @@ Public Enum diaInputTypeEnum
     KInput
 End Enum
 
-''' <summary>Used in SolveMod.9.vb.</summary>
+''' <summary>Used in SolveMod.GeneralCostInfo.vb.</summary>
 Public Enum costsourceEnum
     costsourceValue
 End Enum
 
-''' <summary>Used in Optimization_Mod.19.vb.</summary>
+''' <summary>Used in Optimization_Mod.SetAndCheckJctCosts.vb.</summary>
 Public Enum costdbFormatEnum
     FormatTypeDB
 End Enum
 
-''' <summary>Used in CheckValve.10.vb.</summary>
+''' <summary>Used in CheckValve.ScenarioDataAndDefaults.vb.</summary>
 Public Enum componentJunctionType
     checkValve = 10 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
-''' <summary>Used in SOLVMOD2.24.vb.</summary>
+''' <summary>Used in SOLVMOD2.MachAndMarchFlowCalcs.vb.</summary>
 Public Enum chempakProperty
     Viscosity
 End Enum
 
-''' <summary>Used in ComponentData.11.vb.</summary>
+''' <summary>Used in ComponentData.SystemAndWorkspaceDefaults.vb.</summary>
 Public Enum accelSourceEnum
     accelGravity
 End Enum
 
-''' <summary>Used in SOLVMOD2.32.vb.</summary>
+''' <summary>Used in SOLVMOD2.FindUpPressureKnownMdot.vb.</summary>
 Public Enum ZTEMDataType2
     ABSOLUTE_P
 End Enum
 
-''' <summary>Used in Workspace_Form.4.vb.</summary>
+''' <summary>Used in Workspace_Form.FormLoadAndKeyboard.vb.</summary>
 Public Enum WorkspaceToolboxStateEnum
     ToolboxNoExpandoOrFloat
 End Enum
 
-''' <summary>Used in JunctionCommon.13.vb.</summary>
+''' <summary>Used in JunctionCommon.JctLabelAndImage.vb.</summary>
 Public Enum WorkspaceLayerCategory
     Objects
 End Enum
 
-''' <summary>Used in Pipe_Cls.8.vb.</summary>
+''' <summary>Used in Pipe_Cls.ChangePipeParams.vb.</summary>
 Public Enum WaveSpeedSources
     UserEntered
 End Enum
 
-''' <summary>Used in ComponentData.11.vb.</summary>
+''' <summary>Used in ComponentData.SystemAndWorkspaceDefaults.vb.</summary>
 Public Enum ViscosityModelEnum
     ViscosityModelWater
 End Enum
 
-''' <summary>Used in Pipe_Cls.9.vb.</summary>
+''' <summary>Used in Pipe_Cls.SolverSetupAndPipeArea.vb.</summary>
 Public Enum ViscosityDataChoiceEnum
-    NSL = 6 ' the viscosity model number (ViscosityModel.chb) whose fluid NSL scale data the solver sets up: SolveMod.79.vb:201 compares 6 before the same call
+    NSL = 6 ' the viscosity model number (ViscosityModel.chb) whose fluid NSL scale data the solver sets up: SolveMod.XTSControlValvesAndSetup.vb:201 compares 6 before the same call
 End Enum
 
-''' <summary>Used in Pump.10.vb.</summary>
+''' <summary>Used in Pump.FillJctTypeMDGrid.vb.</summary>
 Public Enum ViscosityCorrectionEnum
     VCDisable
 End Enum
 
-''' <summary>Used in Pump.22.vb.</summary>
+''' <summary>Used in Pump.SolverDataAndCurveAdjust.vb.</summary>
 Public Enum ViscCorrEnum
     HydraulicInstitute
 End Enum
 
-''' <summary>Used in ImpulseImport.4.vb.</summary>
+''' <summary>Used in ImpulseImport.PipeDataParser.vb.</summary>
 Public Enum VertexEnum
     Z_Vertex
 End Enum
@@ -6755,47 +6755,47 @@ Public Enum VariableTypes
     ConstantPropType = 0
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum VariablePropertyOption
-    VariableDensity = 1 ' SystemData.VariableProperties 1: density from the upstream pipe (Pump_Form.20.vb:157)
+    VariableDensity = 1 ' SystemData.VariableProperties 1: density from the upstream pipe (Pump_Form.FourQuadrantAndStartup.vb:157)
 End Enum
 
-''' <summary>Used in SolveMod.8.vb.</summary>
+''' <summary>Used in SolveMod.JctOutputVarsSpecial.vb.</summary>
 Public Enum VapReqdPressureOption
     vpresAreaMethod
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum ValveTransientSpecialConditionValue
     NoSpecialCondition
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum ValveStateValue
     Open
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum ValveSpecialConditionValue
     NoSpecialCondition
 End Enum
 
-''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
 Public Enum ValveConditionConstants
     Initial
 End Enum
 
-''' <summary>Used in SolveMod.89.vb.</summary>
+''' <summary>Used in SolveMod.GSCGoalsAndThermalLinks.vb.</summary>
 Public Enum ValueTypeEnum
     [String]
 End Enum
 
-''' <summary>Used in SOLVMOD2.29.vb.</summary>
+''' <summary>Used in SOLVMOD2.OrificeKFactorAndJctDP.vb.</summary>
 Public Enum ValueKnown
     VALUE_KNOWN
 End Enum
 
-''' <summary>Used in Graphics.6.vb.</summary>
+''' <summary>Used in Graphics.SelectedJunctionVRValues.vb.</summary>
 Public Enum VRFilterSummaryEnum
     vSortAllJuncs
 End Enum
@@ -6805,57 +6805,57 @@ Public Enum UnitsTypeEnum
     UnitsTypeXPercentTrans
 End Enum
 
-''' <summary>Used in GraphData_Form.19.vb.</summary>
+''' <summary>Used in GraphData_Form.PumpCurveChecksAndTransientLists.vb.</summary>
 Public Enum UnitsSystemOptionEnum
     US12_hr_kw = 12 ' a digit count: the other callers of the pump curve comparison pass 12
 End Enum
 
-''' <summary>Used in ControlValve_Form.5.vb.</summary>
+''' <summary>Used in ControlValve_Form.TransientGraphAndUnload.vb.</summary>
 Public Enum UnitsPower
     toOneOff
 End Enum
 
-''' <summary>Used in OutputControl_Form.12.vb, UnitFamily_Cls.vb.</summary>
+''' <summary>Used in OutputControl_Form.ControlFormatAndSelectButtons.vb, UnitFamily_Cls.vb.</summary>
 Public Enum UnitStatus
     usCurrent
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.14.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.DetermineEndCell.vb.</summary>
 Public Enum UnitDomain
     UnitDomainLength
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.15.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.RowCountsAndOptions.vb.</summary>
 Public Enum UNITS_CATEGORIES
     LENGTH
 End Enum
 
-''' <summary>Used in Pipe_Cls.10.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDSelectionAndInsulation.vb.</summary>
 Public Enum TriStateEnum
     [False]
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum TransientTimeEnumValue
     Relative
 End Enum
 
-''' <summary>Used in Output_Form.2.vb.</summary>
+''' <summary>Used in Output_Form.RightClickMenuAndNotes.vb.</summary>
 Public Enum TransientMaxMinType
     resultsMinMax
 End Enum
 
-''' <summary>Used in ComponentData.8.vb.</summary>
+''' <summary>Used in ComponentData.APIInputParameterData.vb.</summary>
 Public Enum ThreeOrTwoWayECTCVKV
     TwoWay
 End Enum
 
-''' <summary>Used in Pump.14.vb.</summary>
+''' <summary>Used in Pump.ParseJctTypeData.vb.</summary>
 Public Enum ThermalEffTypes
     ConstantEfficiency
 End Enum
 
-''' <summary>Used in Pump.22.vb.</summary>
+''' <summary>Used in Pump.SolverDataAndCurveAdjust.vb.</summary>
 Public Enum ThermalEffEnum
     ThermalEffTypeIsentropic
 End Enum
@@ -6865,17 +6865,17 @@ Public Enum TeeWyeDiagramArrangementEnum
     AutomaticLayout
 End Enum
 
-''' <summary>Used in SOLVMOD2.6.vb.</summary>
+''' <summary>Used in SOLVMOD2.JctChokingAndDynamicProps.vb.</summary>
 Public Enum SystemDatabaseSource
-    ChemPak = 2 ' SystemData.DatabaseSource: 2 Chempak (SOLVMOD2.5.vb)
+    ChemPak = 2 ' SystemData.DatabaseSource: 2 Chempak (SOLVMOD2.SprayJctAndSaturationTemp.vb)
 End Enum
 
-''' <summary>Used in SolveMod.66.vb.</summary>
+''' <summary>Used in SolveMod.GeneralDataAndWarnings.vb.</summary>
 Public Enum SwitchEnum
     switchOptionOn
 End Enum
 
-''' <summary>Used in Pump_Form.6.vb.</summary>
+''' <summary>Used in Pump_Form.PumpConfigAndButtons.vb.</summary>
 Public Enum SupportedConfigurationEnum
     CONFIG_Jct
 End Enum
@@ -6885,37 +6885,37 @@ Public Enum SubmergedPumpEnum
     yesSubmergedPump
 End Enum
 
-''' <summary>Used in SOLVMOD2.6.vb, Spray.2.vb, Spray.4.vb and 4 more.</summary>
+''' <summary>Used in SOLVMOD2.JctChokingAndDynamicProps.vb, Spray.JctTypeGridAndConstraints.vb, Spray.PropertiesAndParamChanges.vb and 4 more.</summary>
 Public Enum SprayType
     SPARGER
 End Enum
 
-''' <summary>Used in SOLVMOD2.13.vb.</summary>
+''' <summary>Used in SOLVMOD2.HeatExchangerAndFlowGroups.vb.</summary>
 Public Enum SpecialJctType
     SJ_MASS_BAL_ONLY
 End Enum
 
-''' <summary>Used in SolveMod.24.vb.</summary>
+''' <summary>Used in SolveMod.ConfigAndHeatFlowChecks.vb.</summary>
 Public Enum SpecialConditionSolverNumber
     PAD
 End Enum
 
-''' <summary>Used in SOLVMOD2.7.vb.</summary>
+''' <summary>Used in SOLVMOD2.ConcentrationAndEnthalpyUpdates.vb.</summary>
 Public Enum SonicSpeedAccuracyEnum
     Accurate
 End Enum
 
-''' <summary>Used in SOLVMOD2.7.vb.</summary>
+''' <summary>Used in SOLVMOD2.ConcentrationAndEnthalpyUpdates.vb.</summary>
 Public Enum SolverLegtypeEnum
     Leg_Con
 End Enum
 
-''' <summary>Used in SOLVMOD2.32.vb.</summary>
+''' <summary>Used in SOLVMOD2.FindUpPressureKnownMdot.vb.</summary>
 Public Enum SolverLegTypes
     POWER
 End Enum
 
-''' <summary>Used in SOLVMOD2.14.vb.</summary>
+''' <summary>Used in SOLVMOD2.JctConcentrationsAndEnthalpies.vb.</summary>
 Public Enum SolverBranchQMSTEnum
     STAGNATION
 End Enum
@@ -6925,102 +6925,102 @@ Public Enum SolutionFileStatusEnum
     solutionFileNotSaved
 End Enum
 
-''' <summary>Used in Pump_Form.8.vb.</summary>
+''' <summary>Used in Pump_Form.FormLoadAndKeys.vb.</summary>
 Public Enum SlurryFluidType
     Liquid
 End Enum
 
-''' <summary>Used in Pump.14.vb.</summary>
+''' <summary>Used in Pump.ParseJctTypeData.vb.</summary>
 Public Enum SlurryFlowTypes
     Clean
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum ShowNameNumEnum
     snNone
 End Enum
 
-''' <summary>Used in ControlValve_Form.8.vb.</summary>
+''' <summary>Used in ControlValve_Form.LoadControlValveData.vb.</summary>
 Public Enum SetpointSpecCondition
     FixedSetpoint
 End Enum
 
-''' <summary>Used in ModelDataControl_Form.2.vb, SelectSpecial_Form.vb.</summary>
+''' <summary>Used in ModelDataControl_Form.FormatAndColorButtons.vb, SelectSpecial_Form.vb.</summary>
 Public Enum SelectObjType
     SelectHydraulicJctObjType
 End Enum
 
-''' <summary>Used in ModelData_Mod.6.vb.</summary>
+''' <summary>Used in ModelData_Mod.FillMDGSC.vb.</summary>
 Public Enum ScreenPopulation
     POP_GoalSeekAndControl
 End Enum
 
-''' <summary>Used in Scenario.5.vb, ScenarioMgr_UC.vb.</summary>
+''' <summary>Used in Scenario.CopyAndArchiveData.vb, ScenarioMgr_UC.vb.</summary>
 Public Enum ScenarioType
     ScenarioTypePFA
 End Enum
 
-''' <summary>Used in SolveMod.10.vb.</summary>
+''' <summary>Used in SolveMod.PumpSumOutputVars.vb.</summary>
 Public Enum ScenarioEnum
     CurrentScenario
 End Enum
 
-''' <summary>Used in Pump.14.vb.</summary>
+''' <summary>Used in Pump.ParseJctTypeData.vb.</summary>
 Public Enum ReverseFlowTypes
     Prevention_Disallowed
 End Enum
 
-''' <summary>Used in Pipe_Cls.23.vb.</summary>
+''' <summary>Used in Pipe_Cls.IsPipeDefined.vb.</summary>
 Public Enum ResTypes
     Conduction
 End Enum
 
-''' <summary>Used in SOLVMOD2.19.vb.</summary>
+''' <summary>Used in SOLVMOD2.KFromCvOrKv.vb.</summary>
 Public Enum ReliefValveTypes
     EN14918
 End Enum
 
-''' <summary>Used in ReliefValve_Form.8.vb.</summary>
+''' <summary>Used in ReliefValve_Form.LoadValveData.vb.</summary>
 Public Enum ReliefValveBaseAreaTypeEnum
     User_Defined_ID
 End Enum
 
-''' <summary>Used in SizingCostAssignments_UC.3.vb, SolutionProgress_Form.vb.</summary>
+''' <summary>Used in SizingCostAssignments_UC.SetupCostGrid.vb, SolutionProgress_Form.vb.</summary>
 Public Enum Refreshing
     None
 End Enum
 
-''' <summary>Used in ScenarioManager.10.vb.</summary>
+''' <summary>Used in ScenarioManager.DeleteLoadAndConvert.vb.</summary>
 Public Enum ReadOnlyScenarioEnum
     ReadOnlyScenario
 End Enum
 
-''' <summary>Used in CheckValve_Form.8.vb.</summary>
+''' <summary>Used in CheckValve_Form.TransferCheckValveData.vb.</summary>
 Public Enum RawDataReferenceType
     TransientData
 End Enum
 
-''' <summary>Used in OutputControl_Form.10.vb.</summary>
+''' <summary>Used in OutputControl_Form.FormLoadAndOptionBoxes.vb.</summary>
 Public Enum RENVEVIAObjectType
     PipeObj
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum PumpMaxEfficiencyfor
     UseWarman
 End Enum
 
-''' <summary>Used in Pump.6.vb.</summary>
+''' <summary>Used in Pump.TransientTextAndConsistency.vb.</summary>
 Public Enum PumpFlowrateTypes
     Rotationally_Dynamic
 End Enum
 
-''' <summary>Used in SolveMod.51.vb.</summary>
+''' <summary>Used in SolveMod.SpecialJctStatus.vb.</summary>
 Public Enum PumpDeviceEnum
     jPumpControlDevice
 End Enum
 
-''' <summary>Used in PumpSuggestForm.5.vb.</summary>
+''' <summary>Used in PumpSuggestForm.InternetDataAndSourceOptions.vb.</summary>
 Public Enum PumpCurveType
     HeadCapacity
 End Enum
@@ -7030,22 +7030,22 @@ Public Enum PumpControlState
     SetDP
 End Enum
 
-''' <summary>Used in SolveMod.28.vb.</summary>
+''' <summary>Used in SolveMod.KFactorsAndKnownFlows.vb.</summary>
 Public Enum PumpControlEnum
     pumpctrlCheckValve
 End Enum
 
-''' <summary>Used in Pump.3.vb.</summary>
+''' <summary>Used in Pump.CopyJctTypeDataFromGrid.vb.</summary>
 Public Enum PumpAbsTimeEnum
     PumpAbsoluteTimeViscosity
 End Enum
 
-''' <summary>Used in Pump.9.vb.</summary>
+''' <summary>Used in Pump.EfficiencyPowerAndBEP.vb.</summary>
 Public Enum PropertyStatus
     StatStatusUndefined
 End Enum
 
-''' <summary>Used in ControlValve.10.vb.</summary>
+''' <summary>Used in ControlValve.ListItemsAndDataConsistency.vb.</summary>
 Public Enum PropertyDefinitionErrorCode
     GEN_IGNORABLE
 End Enum
@@ -7060,91 +7060,91 @@ Public Enum PrimaryFormEnum
     FormFluid
 End Enum
 
-''' <summary>Used in ReliefValve_Form.10.vb.</summary>
+''' <summary>Used in ReliefValve_Form.TransferValveData.vb.</summary>
 Public Enum PressureTypeConstants
     ' The relief valve's CrackPressureType for settings read as pressures: 1, as the window's
-    ' Pressure option (Tag "1", JReliefValvePressureTypeEnum.Pressure on load) and SolveMod.46.vb's
+    ' Pressure option (Tag "1", JReliefValvePressureTypeEnum.Pressure on load) and SolveMod.JctSpecificData.vb's
     ' "Absolute pressure readings" case; 0 there reads them as head in feet.
     [Static] = 1
 End Enum
 
-''' <summary>Used in GraphList_Form.6.vb.</summary>
+''' <summary>Used in GraphList_Form.LoadGraphDataAndDragDrop.vb.</summary>
 Public Enum PressureParameterEnum
     fluidStaticTotal
 End Enum
 
-''' <summary>Used in ComponentData.11.vb.</summary>
+''' <summary>Used in ComponentData.SystemAndWorkspaceDefaults.vb.</summary>
 Public Enum PresetFluidTypeEnum
     ' Fluid.FluidType of the "None" fluid a model starts with: the model file reader sets the same
-    ' placeholder with type 1, the standard library's (Scenario.20.vb:68).
+    ' placeholder with type 1, the standard library's (Scenario.SystemPropertiesAndGSCControl.vb:68).
     fluidCustom = 1
 End Enum
 
-''' <summary>Used in SOLVMOD2.18.vb.</summary>
+''' <summary>Used in SOLVMOD2.DynamicMixtureChecks.vb.</summary>
 Public Enum PositionType
     ' JFlowKnown.Position: "0-Inflow; 1-Outflow" (AssignedFlow.vb:32); the window stores 1 for
-    ' outflow (AssignedFlow_Form.5.vb:50), as PosOutflow (UndeclaredConstants.vb:48).
+    ' outflow (AssignedFlow_Form.TransferFlowData.vb:50), as PosOutflow (UndeclaredConstants.vb:48).
     Out = 1
 End Enum
 
-''' <summary>Used in Pipe_Cls.25.vb.</summary>
+''' <summary>Used in Pipe_Cls.FillPopUp.vb.</summary>
 Public Enum PipeSpecialCondTypes
     ptpclosed
 End Enum
 
-''' <summary>Used in SOLVMOD2.33.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipeAxialPointGrid.vb.</summary>
 Public Enum PipeSolnStatus_Enum
     NO_SOLUTION
 End Enum
 
-''' <summary>Used in GraphData_Form.19.vb.</summary>
+''' <summary>Used in GraphData_Form.PumpCurveChecksAndTransientLists.vb.</summary>
 Public Enum PipeParamEnum
-    ' The profile parameter list's default row value (GraphData_Form.19.vb): its values are the
+    ' The profile parameter list's default row value (GraphData_Form.PumpCurveChecksAndTransientLists.vb): its values are the
     ' PipeProfileParameters indexes, whose "Velocity" entry is GraphProfileVelocity (Graphics.vb).
     pipeparamSegmentVelocity = GraphProfileEnum.GraphProfileVelocity
 End Enum
 
-''' <summary>Used in SOLVMOD2.29.vb.</summary>
+''' <summary>Used in SOLVMOD2.OrificeKFactorAndJctDP.vb.</summary>
 Public Enum PipeJoinLosses
     LOSS_COEFFICIENT
 End Enum
 
-''' <summary>Used in ModelData_Mod.6.vb.</summary>
+''' <summary>Used in ModelData_Mod.FillMDGSC.vb.</summary>
 Public Enum PipeGSCParamType
     eResult_PipeFrictionFactor
 End Enum
 
-''' <summary>Used in Optimization_Mod.22.vb.</summary>
+''' <summary>Used in Optimization_Mod.RangeSetsJctListsAndGA.vb.</summary>
 Public Enum PipeEntryEnum
     OptimizeDiamOnly
 End Enum
 
-''' <summary>Used in Pump_Form.8.vb.</summary>
+''' <summary>Used in Pump_Form.FormLoadAndKeys.vb.</summary>
 Public Enum PerformanceDeratingAccousticsMethod
     API_11L_1987
 End Enum
 
-''' <summary>Used in Bend_Form.5.vb.</summary>
+''' <summary>Used in Bend_Form.TransferDataAndLossInputs.vb.</summary>
 Public Enum ParameterDataEnum
     ElevationSpecifiedNormal
 End Enum
 
-''' <summary>Used in Pump.6.vb.</summary>
+''' <summary>Used in Pump.TransientTextAndConsistency.vb.</summary>
 Public Enum ParamTypesEnum
-    ParamTypeTime = 24 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
+    ParamTypeTime = 24 ' unit family index (Units_Mod.UnitArraySetup.vb: 24 Time, 17 Convection Coefficient)
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.12.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.ColumnsAndGridEvents.vb.</summary>
 Public Enum PanelLockEnum
     opt_DB_Modify
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.9.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.ModifyGridAfterEdit.vb.</summary>
 Public Enum PanelID
     LOCKED
 End Enum
 
-''' <summary>Used in AFTAPI.4.vb, MDI_Form.17.vb.</summary>
+''' <summary>Used in AFTAPI.TransientOutputAndInputGetters.vb, MDI_Form.IsometricLayoutAndAlerts.vb.</summary>
 Public Enum OutputEnum
     Output_None
 End Enum
@@ -7159,37 +7159,37 @@ Public Enum OrificeLossTypeEnum
     OrificeLossK
 End Enum
 
-''' <summary>Used in Pipe_Form.11.vb.</summary>
+''' <summary>Used in Pipe_Form.UnitsSizesAndLossLists.vb.</summary>
 Public Enum OptimizeLevels
     NoSize
 End Enum
 
-''' <summary>Used in Optimization_Mod.26.vb.</summary>
+''' <summary>Used in Optimization_Mod.ContinuousDataToPipes.vb.</summary>
 Public Enum OptimizationTypeEnum
     ProgressiveRelaxation
 End Enum
 
-''' <summary>Used in Optimization_Mod.17.vb.</summary>
+''' <summary>Used in Optimization_Mod.SetupConstraintsAndLists.vb.</summary>
 Public Enum OptimizationStatusType
     StatusFeasibleSolutionFound
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.10.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.ModifyGridClick.vb.</summary>
 Public Enum OptimizationPanelsEnum
     costDB
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.12.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.ColumnsAndGridEvents.vb.</summary>
 Public Enum OptimizationMode
     CostOptimization
 End Enum
 
-''' <summary>Used in SizingCostDatabase_UC.14.vb.</summary>
+''' <summary>Used in SizingCostDatabase_UC.DBButtonsLockAndMenu.vb.</summary>
 Public Enum OptControlLockType
     CostDB
 End Enum
 
-''' <summary>Used in Workspace_Layers_PipeJunction_UC.3.vb.</summary>
+''' <summary>Used in Workspace_Layers_PipeJunction_UC.SettingsLoadSave.vb.</summary>
 Public Enum ObjectCategory
     Spatial
 End Enum
@@ -7199,22 +7199,22 @@ Public Enum NodeChangeTypeEnum
     CheckedState = 3 ' = DevExpress stand-in NodeChangeTypeEnum.CheckedState
 End Enum
 
-''' <summary>Used in SolveMod.71.vb.</summary>
+''' <summary>Used in SolveMod.GeneralPumpData.vb.</summary>
 Public Enum MultiScenarioDisplayTypeEnum
     MSDISPLAY_CLUSTER
 End Enum
 
-''' <summary>Used in TeeWye_Form.3.vb.</summary>
+''' <summary>Used in TeeWye_Form.ConstructorAndButtons.vb.</summary>
 Public Enum MenuCheckedState
     MenuChecked
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.14.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.DetermineEndCell.vb.</summary>
 Public Enum MaxMinTransientOptions
     MaxMinTransientMaxMin
 End Enum
 
-''' <summary>Used in Pump.22.vb.</summary>
+''' <summary>Used in Pump.SolverDataAndCurveAdjust.vb.</summary>
 Public Enum MaxEfficiencyEnum
     maxEfficiencyTypeGPM
 End Enum
@@ -7224,12 +7224,12 @@ Public Enum MatrixMethod_ModuleEnum
     Gaussian
 End Enum
 
-''' <summary>Used in SolveMod.81.vb.</summary>
+''' <summary>Used in SolveMod.PumpTransientData.vb.</summary>
 Public Enum MasterOutputFlags
     OUTPUT_STATUS
 End Enum
 
-''' <summary>Used in Workspace_Mod.2.vb.</summary>
+''' <summary>Used in Workspace_Mod.ZoomMenusAndAlignment.vb.</summary>
 Public Enum LinkColorModeEnum
     LinkColorNone
 End Enum
@@ -7239,47 +7239,47 @@ Public Enum LayerCategories
     Cat1_display_textItems
 End Enum
 
-''' <summary>Used in SolveMod.8.vb.</summary>
+''' <summary>Used in SolveMod.JctOutputVarsSpecial.vb.</summary>
 Public Enum LJUnitTypeEnum
-    timeunit = 24 ' unit family index (Units_Mod.9.vb)
+    timeunit = 24 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in SolveMod.27.vb.</summary>
+''' <summary>Used in SolveMod.JctAndPipePressureDrop.vb.</summary>
 Public Enum JunctionTeeKFactorPossibilities
     jcttkfRestrictionFlowDirection
 End Enum
 
-''' <summary>Used in SOLVMOD2.29.vb.</summary>
+''' <summary>Used in SOLVMOD2.OrificeKFactorAndJctDP.vb.</summary>
 Public Enum JunctionStatus
     HYDRO_SOLJUNC
 End Enum
 
-''' <summary>Used in ControlValve.4.vb.</summary>
+''' <summary>Used in ControlValve.EventPropertiesAndLossFactor.vb.</summary>
 Public Enum JunctionStateEnum
     jctstOpen
 End Enum
 
-''' <summary>Used in Spray.9.vb.</summary>
+''' <summary>Used in Spray.ScenarioDataAndDefaults.vb.</summary>
 Public Enum JunctionElementTypes
     eJctSpray = 16 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
-''' <summary>Used in Branch_Form.6.vb.</summary>
+''' <summary>Used in Branch_Form.TransferBranchData.vb.</summary>
 Public Enum JctSizeTypeEnum
     JctSizeAll
 End Enum
 
-''' <summary>Used in SOLVE.Mod.vb.</summary>
+''' <summary>Used in SolveMod.SolverSetupAndConnections.vb.</summary>
 Public Enum JctCtrlStateEnum
     jctctrlLevelRx
 End Enum
 
-''' <summary>Used in SOLVMOD2.6.vb.</summary>
+''' <summary>Used in SOLVMOD2.JctChokingAndDynamicProps.vb.</summary>
 Public Enum JPresKnown_Type
     STAGNANT
 End Enum
 
-''' <summary>Used in Pipe_Form.14.vb.</summary>
+''' <summary>Used in Pipe_Form.RangeMaterialsAndFriction.vb.</summary>
 Public Enum InsulationDataSource
     Database
     Custom
@@ -7292,17 +7292,17 @@ Public Enum InstallLevelEnum
     InstallForChempakData = 9
 End Enum
 
-''' <summary>Used in ComponentData.8.vb.</summary>
+''' <summary>Used in ComponentData.APIInputParameterData.vb.</summary>
 Public Enum ImpellerTypeEnum
     ImpellerRatio
 End Enum
 
-''' <summary>Used in Junction_Mod.8.vb. A junction's default icon size is -1 (JunctionCommon.10.vb, GlobalEdit_JctCommon_Form, Workspace_Mod.15.vb).</summary>
+''' <summary>Used in Junction_Mod.CommonDataTransfer.vb. A junction's default icon size is -1 (JunctionCommon.InitializeAndAddPipe.vb, GlobalEdit_JctCommon_Form, Workspace_Mod.PasteAndUndo.vb).</summary>
 Public Enum ImageSizeEnum
     isizeUndefined = -1
 End Enum
 
-''' <summary>Used in SolveMod.73.vb.</summary>
+''' <summary>Used in SolveMod.GeneralValveData.vb.</summary>
 Public Enum HeaderTwoLinesType
     wrap1
 End Enum
@@ -7312,22 +7312,22 @@ Public Enum HXAvailEnum
     XferMetLast
 End Enum
 
-''' <summary>Used in ScenarioManager.7.vb.</summary>
+''' <summary>Used in ScenarioManager.SetScenarioAndMerge.vb.</summary>
 Public Enum GoSnapSettingsEnum
     GoSnapNone
 End Enum
 
-''' <summary>Used in SolveMod.35.vb.</summary>
+''' <summary>Used in SolveMod.HeatTransferCoefficients.vb.</summary>
 Public Enum GlobalNusseltCorrelationEnum
     Usage1
 End Enum
 
-''' <summary>Used in SolveMod.87.vb.</summary>
+''' <summary>Used in SolveMod.GeneralGSCVariables.vb.</summary>
 Public Enum GSCSurgeParamTypeEnum
     gscSurgeTankPressure
 End Enum
 
-''' <summary>Used in SolveMod.87.vb.</summary>
+''' <summary>Used in SolveMod.GeneralGSCVariables.vb.</summary>
 Public Enum GSCPipeParamTypeEnum
     gscPipeFlowrate
 End Enum
@@ -7342,7 +7342,7 @@ Public Enum FractionUnits
     Mole_Mole_3 = 2 ' SystemData.FractionUnitsType: ConcentrationBasisEnum, 1 mass, 2 mole
 End Enum
 
-''' <summary>Used in ComponentData.11.vb, RefProp.vb.</summary>
+''' <summary>Used in ComponentData.SystemAndWorkspaceDefaults.vb, RefProp.vb.</summary>
 Public Enum FractionType
     Percent = 2 ' a new model's FractionUnitsType: "2 = mole based (default)" (FluidPropertiesData.vb:679-681)
 End Enum
@@ -7352,10 +7352,10 @@ Public Enum FluidPropertyCalcTypeEnum
     fluidPropertyConductivity = 3 ' fluidPropertyTypeEnum's, as the lines beside it pass (DBManage_Fluid_Form.vb:1223, 1348)
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.3.vb, RefProp.vb.</summary>
+''' <summary>Used in AS_Fluid_GasUC.ButtonClicks.vb, RefProp.vb.</summary>
 Public Enum FluidDatabaseSource
-    ' SystemData.DatabaseSource and Pipe.AmbientFluidDB: 6 and 7 are REFPROP (SOLVMOD2.5.vb:63);
-    ' the ambient air is written with 6 (Pipe_Cls.6.vb:943). That 10 is 7 is not shown.
+    ' SystemData.DatabaseSource and Pipe.AmbientFluidDB: 6 and 7 are REFPROP (SOLVMOD2.SprayJctAndSaturationTemp.vb:63);
+    ' the ambient air is written with 6 (Pipe_Cls.CopyDataFromGrid.vb:943). That 10 is 7 is not shown.
     REFPROP_SOURCE_8 = 6
     REFPROP_SOURCE_10 = 7
 End Enum
@@ -7365,42 +7365,42 @@ Public Enum FluidCompType
     CustomFluid
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum FluidCanteraObjectIdx
-    BayerLiquor = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.5.vb:115)
+    BayerLiquor = 5 ' Fluid.FluidType 5 is Bayer Liquor (AS_Fluid_GasUC.FluidListsAndAliases.vb:115)
 End Enum
 
-''' <summary>Used in SOLVE.Mod.vb.</summary>
+''' <summary>Used in SolveMod.SolverSetupAndConnections.vb.</summary>
 Public Enum FlowDirectionEnum
     flowDirectionUndefined
 End Enum
 
-''' <summary>Used in SolveMod.15.vb.</summary>
+''' <summary>Used in SolveMod.TextOnlyVarsAndSolverSetup.vb.</summary>
 Public Enum FileTypes
     OutputDir
 End Enum
 
-''' <summary>Used in AssignedPressure_Form.3.vb.</summary>
+''' <summary>Used in AssignedPressure_Form.TransientTransferAndFormEvents.vb.</summary>
 Public Enum FieldRefEnum
     JctRef
 End Enum
 
-''' <summary>Used in ExcelExportManager_Form.9.vb.</summary>
+''' <summary>Used in ExcelExportManager_Form.SetParamAndUnitsFromOutput.vb.</summary>
 Public Enum FieldDataObjType
     FieldDataTypePipe
 End Enum
 
-''' <summary>Used in Spray.3.vb.</summary>
+''' <summary>Used in Spray.SolverAndTransientData.vb.</summary>
 Public Enum FactorEnum
     Length2
 End Enum
 
-''' <summary>Used in MDI_Form.11.vb.</summary>
+''' <summary>Used in MDI_Form.InitializeAndAnalysisMenu.vb.</summary>
 Public Enum FORMMultiFluidWarnings
     ShowForm_Renamed
 End Enum
 
-''' <summary>Used in ExcelExportManager.2.vb.</summary>
+''' <summary>Used in ExcelExportManager.SaveReadAndExecute.vb.</summary>
 Public Enum ExportMode
     ExportSingleWorkbook
 End Enum
@@ -7410,42 +7410,42 @@ Public Enum ExponentialEnum
     Exponential
 End Enum
 
-''' <summary>Used in JunctionCommon.4.vb.</summary>
+''' <summary>Used in JunctionCommon.InitialSolverData.vb.</summary>
 Public Enum ExchangerTypeEnum
     ExchangerTypeNaturalConvection
 End Enum
 
-''' <summary>Used in Pipe_Form.4.vb.</summary>
+''' <summary>Used in Pipe_Form.ExternalConvectionAndTabChecks.vb.</summary>
 Public Enum ErrLvlEnum
     ErrLvl_Warning
 End Enum
 
-''' <summary>Used in Pump_Form.15.vb.</summary>
+''' <summary>Used in Pump_Form.SpeedAndTypeOptions.vb.</summary>
 Public Enum E_PumpCategory
     Compressor
 End Enum
 
-''' <summary>Used in DBManage_Material_Form.3.vb.</summary>
+''' <summary>Used in DBManage_Material_Form.InsulationEditAndItemDelete.vb.</summary>
 Public Enum EItem
     Insulation
 End Enum
 
-''' <summary>Used in AS_Fluid_GasUC.4.vb.</summary>
+''' <summary>Used in AS_Fluid_GasUC.SourceJunctionsAndLoad.vb.</summary>
 Public Enum ECompressibilityFactor
     Value_of_Z
 End Enum
 
-''' <summary>Used in SolveMod.68.vb.</summary>
+''' <summary>Used in SolveMod.GeneralHexData.vb.</summary>
 Public Enum DisplayModeType
     Show_Single_Scenario
 End Enum
 
-''' <summary>Used in ComponentData.16.vb.</summary>
+''' <summary>Used in ComponentData.SectioningAndTransientControl.vb.</summary>
 Public Enum DifferenceMethodEnum
     fdForwardDifferenceMethod
 End Enum
 
-''' <summary>Used in Pipe_Form.14.vb.</summary>
+''' <summary>Used in Pipe_Form.RangeMaterialsAndFriction.vb.</summary>
 Public Enum DiameterVariationType
     ContinuousSizeRange
 End Enum
@@ -7455,28 +7455,28 @@ Public Enum DiaAreaInputTypeEnum
     AreaInput
 End Enum
 
-''' <summary>Used in SolveMod.66.vb.</summary>
+''' <summary>Used in SolveMod.GeneralDataAndWarnings.vb.</summary>
 Public Enum DetailedOptEnum
     DetailedOptBooleanTrue
 End Enum
 
-''' <summary>Used in Optimization_Mod.24.vb.</summary>
+''' <summary>Used in Optimization_Mod.WriteBigDotArgs.vb.</summary>
 Public Enum DesignType
     RECTANGULAR
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum DependentDataEnumValue
     NotUsed
 End Enum
 
-''' <summary>Used in Scenario.2.vb.</summary>
+''' <summary>Used in Scenario.DataAccessAndArchive.vb.</summary>
 Public Enum DemoMode
-    ' The demo version (DemoType 4, ScenarioManager.7.vb); never 0, which is no demo.
+    ' The demo version (DemoType 4, ScenarioManager.SetScenarioAndMerge.vb); never 0, which is no demo.
     Edition_Demo = 4
 End Enum
 
-''' <summary>Used in Dialog_Mod.2.vb.</summary>
+''' <summary>Used in Dialog_Mod.OpenBuildFile.vb.</summary>
 Public Enum DemoLevels
     ' A demo level whose number is not known: -1 matches no DemoType (0 is no demo), so no module
     ' is enabled by it.
@@ -7488,77 +7488,77 @@ Public Enum DatabaseObjectEnum
     DB_Engineering
 End Enum
 
-''' <summary>Used in SolveMod.27.vb.</summary>
+''' <summary>Used in SolveMod.JctAndPipePressureDrop.vb.</summary>
 Public Enum CustomUnitGroupIndex
-    cugidInputTime = 24 ' unit family index (Units_Mod.9.vb: 24 Time, 17 Convection Coefficient)
+    cugidInputTime = 24 ' unit family index (Units_Mod.UnitArraySetup.vb: 24 Time, 17 Convection Coefficient)
 End Enum
 
-''' <summary>Used in SOLVMOD2.14.vb.</summary>
+''' <summary>Used in SOLVMOD2.JctConcentrationsAndEnthalpies.vb.</summary>
 Public Enum CurveFitEnum
     THIRD_QUADRANT_DIMENSIONLESS_COEFFICIENTS
 End Enum
 
-''' <summary>Used in Optimization_Mod.2.vb.</summary>
+''' <summary>Used in Optimization_Mod.OptControlStatus.vb.</summary>
 Public Enum CostSourceTypeEnuM
     CostSourceInternal
 End Enum
 
-''' <summary>Used in DBCreate_Cost_Form.7.vb.</summary>
+''' <summary>Used in DBCreate_Cost_Form.CostListsAndUpdates.vb.</summary>
 Public Enum CostPageTypeEnum
     PageAddLoss
 End Enum
 
-''' <summary>Used in SolveMod.66.vb.</summary>
+''' <summary>Used in SolveMod.GeneralDataAndWarnings.vb.</summary>
 Public Enum CostOrSizingEnum
     Level2ForOptimzeAndCost
 End Enum
 
-''' <summary>Used in UserOptions_Form.7.vb.</summary>
+''' <summary>Used in UserOptions_Form.LoadFileOptionsAndDefaults.vb.</summary>
 Public Enum ConvertUnitSourceEnum
     ConvertUnitSourceTable
 End Enum
 
 ''' <summary>Used in DBManage_Fluid_Form.vb.</summary>
 Public Enum ConversionTypes
-    convertPressure = 6 ' unit family index (Units_Mod.9.vb)
+    convertPressure = 6 ' unit family index (Units_Mod.UnitArraySetup.vb)
 End Enum
 
-''' <summary>Used in SolveMod.84.vb.</summary>
+''' <summary>Used in SolveMod.TimeRangesAndValveStateChecks.vb.</summary>
 Public Enum ControlStates
     TypicalState
 End Enum
 
-''' <summary>Used in SOLVMOD2.13.vb.</summary>
+''' <summary>Used in SOLVMOD2.HeatExchangerAndFlowGroups.vb.</summary>
 Public Enum ControlPumpState
     PumpCurveLimitFound
 End Enum
 
-''' <summary>Used in Workspace_Mod.4.vb.</summary>
+''' <summary>Used in Workspace_Mod.InitializeProjectObjects.vb.</summary>
 Public Enum ConstantDensityEnum
-    CONSTANT_DENSITY = -1 ' SystemData.ConstantDensity is True, -1, for constant density (ExcelExportManager.7.vb:33, MDI_Form.14.vb:457)
+    CONSTANT_DENSITY = -1 ' SystemData.ConstantDensity is True, -1, for constant density (ExcelExportManager.GeneralInfoExport.vb:33, MDI_Form.OptionsAndViewMenus.vb:457)
 End Enum
 
-''' <summary>Used in Junction_Mod.13.vb.</summary>
+''' <summary>Used in Junction_Mod.ValveTablesAndInterfaces.vb.</summary>
 Public Enum Connected_Pipe
     P1
 End Enum
 
-''' <summary>Used in Pipe_Cls.15.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDParameterValue.vb.</summary>
 Public Enum ConnectLocationEnum
     Upstream
 End Enum
 
-''' <summary>Used in SOLVMOD2.5.vb.</summary>
+''' <summary>Used in SOLVMOD2.SprayJctAndSaturationTemp.vb.</summary>
 Public Enum ConductivityTypeEnum
     FIXED
 End Enum
 
-''' <summary>Used in SolveMod.65.vb.</summary>
+''' <summary>Used in SolveMod.PipeHTNonDimNumbers.vb.</summary>
 Public Enum ConductivitySourceTypeEnum
     EQUATION
 End Enum
 
-''' <summary>Used in Junction_Mod.9.vb.</summary>
+''' <summary>Used in Junction_Mod.EquationImageAndFinalXfer.vb.</summary>
 Public Enum ConditionEnum
     ValveEnabled
 End Enum
@@ -7573,18 +7573,18 @@ Public Enum ComplexityEnum
     COMPLEXITY_EXPERT
 End Enum
 
-''' <summary>Used in SolveMod.27.vb.</summary>
+''' <summary>Used in SolveMod.JctAndPipePressureDrop.vb.</summary>
 Public Enum CompMode
     ' A demo type, never 0 (DemoType 0 is no demo); 5 from the name.
     dem05 = 5
 End Enum
 
-''' <summary>Used in HeatExchanger.4.vb.</summary>
+''' <summary>Used in HeatExchanger.ChangeJctSpecificParams.vb.</summary>
 Public Enum CompConnectEnum
     cnJHEX = 15 ' junction type (GlobalDeclarations.JunctionTypeEnum): compared with/passed as JctType
 End Enum
 
-''' <summary>Used in Screen_Form.6.vb.</summary>
+''' <summary>Used in Screen_Form.ButtonsAndCalculateK.vb.</summary>
 Public Enum ComboListEqptEnum
     Loss_JunctionEnum
 End Enum
@@ -7594,32 +7594,32 @@ Public Enum CntlValveTypes
     typeCntlValveFL
 End Enum
 
-''' <summary>Used in SOLVMOD2.29.vb.</summary>
+''' <summary>Used in SOLVMOD2.OrificeKFactorAndJctDP.vb.</summary>
 Public Enum ChokeStates
     CHOKED_FLOW
 End Enum
 
-''' <summary>Used in Workspace_Mod.4.vb.</summary>
+''' <summary>Used in Workspace_Mod.InitializeProjectObjects.vb.</summary>
 Public Enum ChempakPhaseEnum
     LIQUID = 0 ' SystemData.ChempakPhase is tested against phaseEnum.phaseSaturatedLiquid (0) for a liquid (Fluid_Mod.vb:315)
 End Enum
 
-''' <summary>Used in SolveMod.61.vb.</summary>
+''' <summary>Used in SolveMod.ForwardFlowAndResultChecks.vb.</summary>
 Public Enum CheckValveType
     checkValveSpray
 End Enum
 
-''' <summary>Used in Pipe_Cls.10.vb.</summary>
+''' <summary>Used in Pipe_Cls.MDSelectionAndInsulation.vb.</summary>
 Public Enum CheckBoxEnum
     Checked
 End Enum
 
-''' <summary>Used in MDI_Form.17.vb.</summary>
+''' <summary>Used in MDI_Form.IsometricLayoutAndAlerts.vb.</summary>
 Public Enum BoolStateeNUM
     BoolTOG
 End Enum
 
-''' <summary>Used in Junction_Mod.11.vb.</summary>
+''' <summary>Used in Junction_Mod.BaseAreaRatioAndMultipliers.vb.</summary>
 Public Enum BaseAreaSpecificTypeConstants
     UseSpecificArea
     DerivedArea
@@ -7628,7 +7628,7 @@ Public Enum BaseAreaSpecificTypeConstants
     UserDiameter
 End Enum
 
-''' <summary>Used in MDI_Form.14.vb.</summary>
+''' <summary>Used in MDI_Form.OptionsAndViewMenus.vb.</summary>
 Public Enum AvailabilityEnum
     LAUNCHER
 End Enum
@@ -7638,34 +7638,34 @@ Public Enum AppearanceFormStyleEnum
     SecondaryForm
 End Enum
 
-''' <summary>Used in Pump_Form.9.vb.</summary>
+''' <summary>Used in Pump_Form.LoadPumpData.vb.</summary>
 Public Enum AlertTypeCodes
     alertPump
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum AddPipePressureLossTypeEnum
     Velocity
 End Enum
 
-''' <summary>Used in CheckValve.8.vb.</summary>
+''' <summary>Used in CheckValve.InitializeAndBuildJctType.vb.</summary>
 Public Enum AddPipeFlowValueEnum
     Velocity
 End Enum
 
-''' <summary>Used in SolveMod.61.vb.</summary>
+''' <summary>Used in SolveMod.ForwardFlowAndResultChecks.vb.</summary>
 Public Enum AddLossIdentifierENUM
     aliVSCV
 End Enum
 
-''' <summary>Used in Chempak.7.vb.</summary>
+''' <summary>Used in Chempak.SaturationAndTransportProps.vb.</summary>
 Public Enum AFT_Fluid_Database
-    DBase_CP2015 = 2 ' SystemData.DatabaseSource: 2 Chempak (SOLVMOD2.5.vb:345)
+    DBase_CP2015 = 2 ' SystemData.DatabaseSource: 2 Chempak (SOLVMOD2.SprayJctAndSaturationTemp.vb:345)
 End Enum
 
-''' <summary>Used in SOLVMOD2.35.vb.</summary>
+''' <summary>Used in SOLVMOD2.PipeInternalVarsAndSoundPower.vb.</summary>
 Public Enum AFTTipTypes
-    CalcJSPL_dB = 69 ' the junction output number of the sound power level (AFTAPIParameters.7.vb:587)
+    CalcJSPL_dB = 69 ' the junction output number of the sound power level (AFTAPIParameters.SlurryForcesJunctionOutputs.vb:587)
 End Enum
 
 ''' <summary>Used in Separator.vb.</summary>

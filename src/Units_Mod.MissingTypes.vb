@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module Units_Mod
-    ''' <summary>Used in AreaChange_Form.2.vb.</summary>
+    ''' <summary>Used in AreaChange_Form.JunctionFormInterfaceAndButtons.vb.</summary>
     Public Enum readoutunitsOption
         readoutOptionConnPipeMethod
         readoutOptionMinPipeMethod

@@ -3,7 +3,7 @@
 ' otherwise the numbers are a guess: members count from 0 in order of first use, a None/Undefined
 ' member first.
 Partial Module Workspace_Mod
-    ''' <summary>Used in Pump_Form.19.vb.</summary>
+    ''' <summary>Used in Pump_Form.PumpDiagram.vb.</summary>
     Public Enum slurry
         none
     End Enum

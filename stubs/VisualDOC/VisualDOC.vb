@@ -3,7 +3,7 @@ Imports System.Runtime.CompilerServices
 ' Stand-in for the VisualDOC optimiser libraries (visualdoc.dll: the DOT, DOC and OPTIM routines,
 ' and VDOCGA.dll: the genetic search), native libraries that can't be had here (see README.md):
 ' only the routines the program calls, in the parameter forms of its declarations, written from
-' their callers (src/Optimization_Mod.14.vb, .15.vb, .20.vb and the loops in src/SolveMod.42.vb).
+' their callers (src/Optimization_Mod.OptimizeContinuousAndDefaults.vb, .15.vb, .20.vb and the loops in src/SolveMod.RunSolver.vb).
 '
 ' DOTSTR and DOT510 give work-array sizes (IERR 0). DOT (methods 1 to 3, one search for all),
 ' ALLDOT (method 4) and DOC (the discrete stage of methods 1 to 3) optimise, in the reverse

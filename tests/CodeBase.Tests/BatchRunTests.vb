@@ -102,7 +102,7 @@ Public Class BatchRunTests
     End Sub
 
     ' A batch list file whose CONVERT entry comes before a saved model: the model is converted and
-    ' saved, and the batch status says so once (SolveMod.40.vb).
+    ' saved, and the batch status says so once (SolveMod.BatchRun.vb).
     <Test>
     Public Sub BatchConvertReportsEachModelConvertedOnce()
         Dim OutFile As String = Nothing
@@ -139,7 +139,7 @@ Public Class BatchRunTests
                                   "All batch runs completed without errors!"}))
     End Sub
 
-    ' A batch's test export (an entry TEST_EXPORT_ACTIVE before its models, SolveMod.40.vb) gathers
+    ' A batch's test export (an entry TEST_EXPORT_ACTIVE before its models, SolveMod.BatchRun.vb) gathers
     ' each model's graphs (CompareTools.Tools.GetGraphs); for a model with no graph list items it
     ' ends the graph process as it does after exporting graphs, the main window's controls enabled.
     <Test>

@@ -40,7 +40,7 @@ Public Class EnumNumbersTests
         End With
     End Sub
 
-    ' A standard-library fluid as the fluid panel sets it (AS_Fluid_GasUC.2.vb: DatabaseSource and
+    ' A standard-library fluid as the fluid panel sets it (AS_Fluid_GasUC.TransferFluidData.vb: DatabaseSource and
     ' FluidType from FluidDatabase.AFTStandard), its data set up by the program's own routine for
     ' a fixed-Z air (SetupDemoFluidProps): the solver's compressibility is that Z and its specific
     ' heat the fluid's polynomial, not the Chempak or default branches.
@@ -130,7 +130,7 @@ Public Class EnumNumbersTests
         Next
     End Sub
 
-    ' The stored solution method codes (2-7, ComponentData.15.vb) name the same method in the
+    ' The stored solution method codes (2-7, ComponentData.SolutionInfo.vb) name the same method in the
     ' output's solution-control list and in the solver's set-up: a new model's length march with
     ' Mach number limits (5) is listed as such, the lumped adiabatic method (6) needs no
     ' isothermal temperature and the lumped isothermal one (7) gets its temperature in deg. R.
@@ -256,7 +256,7 @@ Public Class EnumNumbersTests
     End Sub
 
     ' A scenario's junction line, rebuilt with no parent as an older model file's scenario is
-    ' (Scenario.11.vb: BuildJctScenarioData with ActionType 4, delete), keeps its own data: the
+    ' (Scenario.VRDataSameAsParent.vb: BuildJctScenarioData with ActionType 4, delete), keeps its own data: the
     ' ActionType codes 1 add, 2 update, 3 compare, 4 delete of CommonStrings.CompareDataString.
     <Test>
     Public Sub ScenarioJunctionLineRebuiltWithoutParentKeepsItsData()
@@ -275,7 +275,7 @@ Public Class EnumNumbersTests
 
     ' Scenario comparison, the property editor and the Model Data grid read an object's model data
     ' by the codes its list gives (GetMDParamDictionary): a pump's 102 type and 154 slurry derating method
-    ' (Pump.13.vb), a new pipe's 41 and 42, shown on the workspace (5) and in the output (-1).
+    ' (Pump.MDParamSelection.vb), a new pipe's 41 and 42, shown on the workspace (5) and in the output (-1).
     <Test>
     Public Sub ModelDataCodesReadTheObjectsOwnValues()
         StartBehindLicenceCheck()
@@ -290,8 +290,8 @@ Public Class EnumNumbersTests
         Assert.That(Pipe.GetMDParameterValue(MDParameterNames.OnOutput), [Is].EqualTo("Shown"))
     End Sub
 
-    ' The Model Data grid's check valve row gives each header column one cell (CheckValve.4.vb,
-    ' FillJctTypeMDGrid, under the columns of CheckValve.6.vb, LoadJctTypeMDHeader): the swing
+    ' The Model Data grid's check valve row gives each header column one cell (CheckValve.ModelDataGridFill.vb,
+    ' FillJctTypeMDGrid, under the columns of CheckValve.ModelDataGridHeaders.vb, LoadJctTypeMDHeader): the swing
     ' check group (139) with its angles set or unset, and the same group for a valve of another
     ' model.
     <Test>

@@ -203,7 +203,7 @@ Public Class NetworkRunTests
     End Sub
 
     ' A repeating transient (a junction's Repeat Transient) reads its table at the run time's
-    ' remainder on the table's span (SolveMod.6.vb): a table of 0 to 2 s is read at 0 s after two
+    ' remainder on the table's span (SolveMod.CreateLegsAndPipeHTOutput.vb): a table of 0 to 2 s is read at 0 s after two
     ' whole spans (4 s) and after three (6 s) alike, and at 1 s after 7 s.
     <Test>
     Public Sub RepeatingTransientStartsAgainAfterEachWholeSpan()

@@ -39,7 +39,7 @@ Public Class NumbersSeenByUseTests
         Assert.That(Cells, Does.Contain("100").And.Contain("95").And.Contain("90"))
     End Sub
 
-    ' Output_Mod.7.vb: the absolute flow tolerance chosen in the Tolerance section of
+    ' Output_Mod.GeneralSolutionControlInfo.vb: the absolute flow tolerance chosen in the Tolerance section of
     ' Analysis > Steady Solution Control, then a model built; Window > Model Data's general list gives
     ' the mass flow rate tolerance once (the Output window's list is written by the same routine).
     <Test>

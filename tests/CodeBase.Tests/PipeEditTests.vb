@@ -63,7 +63,7 @@ Public Class PipeEditTests
         Assert.That(Copy.BuildData().Split(","c).Length, [Is].EqualTo(Record.Split(","c).Length))
     End Sub
 
-    ' Pipe_Cls.18.vb: a pipe's notes ending in a space read back as written, and the
+    ' Pipe_Cls.BuildData.vb: a pipe's notes ending in a space read back as written, and the
     ' field after them keeps its place.
     <Test>
     Public Sub PipeNotesEndingInSpaceReadBack()
@@ -212,7 +212,7 @@ Public Class PipeEditTests
         Assert.That(PipeObj(1).AddLossK(False), [Is].EqualTo(2.5).Within(0.001))
     End Sub
 
-    ' Pipe_Form.3.vb: with the final length blank, showing the elevation graph in
+    ' Pipe_Form.InsulationTypeAndRestraint.vb: with the final length blank, showing the elevation graph in
     ' length-along-pipe mode keeps the lengths and elevations entered in the grid.
     <Test>
     Public Sub ElevationGraphKeepsGridWhenFinalLengthBlank()

@@ -232,7 +232,7 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
-    ' Optimization_Mod.28.vb: P1 and P2 moved into a new common size group on the
+    ' Optimization_Mod.CommonSizeGroups.vb: P1 and P2 moved into a new common size group on the
     ' Size/Cost Assignments page are linked (one the group's basis, the other to it); the sizing
     ' window's Undo takes both out of the group again and leaves neither linked.
     <Test>
@@ -288,7 +288,7 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
-    ' Optimization_Mod.15.vb: continuous sizing takes its design variable scaling from
+    ' Optimization_Mod.InitializeDOT.vb: continuous sizing takes its design variable scaling from
     ' its own controls. Goal seek's Desired Design Variable Scaled Values set to 1 in Analysis
     ' Setup, then goal seek ignored: sizing P1, its own setting at 0 as a new model has it (0 or
     ' less: no scaling), runs with the solver's scaling off (IPRM(2) = -1 among the parameters
@@ -325,7 +325,7 @@ Public Class SizingTests
         End Try
     End Sub
 
-    ' SizingDesignRequirements_UC.10.vb: a general junction design requirement renamed on
+    ' SizingDesignRequirements_UC.RenameAndCheckboxes.vb: a general junction design requirement renamed on
     ' the Design Requirements page shows its new name over its own column of the application grid,
     ' column 2 after the junction type column; the type column keeps its title.
     <Test>

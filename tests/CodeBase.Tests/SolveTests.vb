@@ -53,7 +53,7 @@ Public Class SolveTests
         Assert.That(MaxPipeIndex, [Is].EqualTo(1))
     End Sub
 
-    ' The solver's messages format their numbers with FormatNum (SOLVMOD2.3.vb, TeeWye.vb): a
+    ' The solver's messages format their numbers with FormatNum (SOLVMOD2.TransferJctResultsToPipe.vb, TeeWye.vb): a
     ' negative number keeps its minus sign, -123.456 to four figures -123.5, as 123.456 gives 123.5.
     <Test>
     Public Sub NegativeNumberFormattedForMessagesKeepsItsSign()

@@ -12,10 +12,10 @@ Friend Module SolverStart
     ''' Analysis > Run on the current model; False when the model was not ready to run.
     ''' The one place a test sets the protection mode, for the run only: past StartSolver's check the
     ''' run checks the licence twice more, at points no test can step past by calling what follows
-    ''' them. The solver's timed re-check sits inside its iteration loop (SolveMod.49.vb, after each
+    ''' them. The solver's timed re-check sits inside its iteration loop (SolveMod.IterativeSolver.vb, after each
     ''' pass: RightsManagement_Mod.ReCheckProtectionOnTime, which in "no protection" mode spoils
     ''' ProtectCheckTime, so SendFinalMessages ends every run PROTECTION_ERROR), and View Output's
-    ''' CheckAppProtection sits in the middle of ViewResults (SolveMod.58.vb), where no licence ends
+    ''' CheckAppProtection sits in the middle of ViewResults (SolveMod.ViewResults.vb), where no licence ends
     ''' the program. So the run stands in the state a passed check leaves, the exempt mode both checks
     ''' accept; the program's checks are unchanged, and "no protection" is put back in Finally.
     ''' </summary>
@@ -313,7 +313,7 @@ Public Class SteadyRunTests
         Assert.That(PipeOutput(AFTAPIParameters.APIParamPipeOutput.FrictionFactor, ""), [Is].EqualTo(0.017).Within(0.5).Percent)
     End Sub
 
-    ' SolveMod.49.vb: a run whose flow loop converges on the last pass its iteration limit allows
+    ' SolveMod.IterativeSolver.vb: a run whose flow loop converges on the last pass its iteration limit allows
     ' (the limit set to the passes the same model took) completes with no convergence error.
     <Test>
     Public Sub RunConvergingOnTheLastAllowedPassCompletes()
@@ -405,7 +405,7 @@ Public Class SteadyRunTests
         Assert.That(Inlet.Values(0), [Is].EqualTo(PipeOutput(AFTAPIParameters.APIParamPipeOutput.EnthalpyStaticInlet, "kJ/kg")).Within(0.5).Percent)
     End Sub
 
-    ' Graph_UC.3.vb: on a pressure profile of P1 (0 to 1000 ft), junction labels at a
+    ' Graph_UC.PropertiesAndJunctionLabels.vb: on a pressure profile of P1 (0 to 1000 ft), junction labels at a
     ' shared pipe position (300 ft) each get a line, and so does every label after them (600 ft).
     <Test>
     Public Sub ProfileGraphPlacesJunctionLabelsSharingAPosition()
@@ -429,7 +429,7 @@ Public Class SteadyRunTests
         End Try
     End Sub
 
-    ' Graph_UC.15.vb: Generation Details lists the graph's explanation one line a row,
+    ' Graph_UC.ToolbarAndLegendEvents.vb: Generation Details lists the graph's explanation one line a row,
     ' its lines begun with vbCr as the curve explanations are, and a line break after them as
     ' AppendLine writes it, with no stray line-feed.
     <Test>

@@ -44,7 +44,7 @@ Public Class WorkspacePanelTests
     End Sub
 
     ' A check valve whose displaced fluid mass is given by the user lists each of its properties by
-    ' name (CheckValve.9.vb, JctPropertiesOK), no nameless line among them: a swing check valve and a
+    ' name (CheckValve.CopyAndPropertyChecks.vb, JctPropertiesOK), no nameless line among them: a swing check valve and a
     ' translating disk valve.
     <Test>
     Public Sub CheckValvePropertiesAreEachNamed()
