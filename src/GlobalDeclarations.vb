@@ -4073,7 +4073,7 @@ Friend Module GlobalDeclarations
         equivLengthLossTypeValveUser = 3
         equivLengthLossTypeValveMax = 2
         ' The user type: both branches that name these keep the user-entered lengths, as the
-        ' code does for type 3 elsewhere (Valve.vb, Valve_Cls_A.vb).
+        ' code does for type 3 elsewhere (Valve.vb, Valve.CopyJctTypeDataFromGrid.vb).
         ELPUserValues = 3
         equivLengthLossTypeValveCalculateFromPipeData = 3
     End Enum

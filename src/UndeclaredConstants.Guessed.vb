@@ -36,7 +36,7 @@ Friend Module UndeclaredConstantsGuessed
     Friend Const COMPLEXITY_ENTERPRISE As Integer = 0
 
     ' First used in Bend.vb.
-    Friend Const roughnessTypeScaleOnly As Integer = 3 ' not a guess: Hazen-Williams, the roughness type whose C the fitting tables take (Valve_Cls_A.vb, Valve.LossFactorAndMultipliers.vb)
+    Friend Const roughnessTypeScaleOnly As Integer = 3 ' not a guess: Hazen-Williams, the roughness type whose C the fitting tables take (Valve.CopyJctTypeDataFromGrid.vb, Valve.LossFactorAndMultipliers.vb)
     Friend Const elbowlosstype3KDarbySpecify As Integer = 16 ' the elbow's user 3-K (darby3KLossTypeElbowEnum.darby3KLossTypeElbowUser)
 
     ' First used in AssignedPressure.vb.

@@ -5280,7 +5280,7 @@ Public Enum losstypeEnum
     ' 0 Cv, 1 K, 2 K variable, 3 resistance curve, 5 Cv variable, 7 Kv, 8 Kv variable, 12 CdA, 14
     ' inline Cd; tees 0 post-loss, 1 detailed, 2 simple (TeeWye.vb:220-229). Heat exchanger
     ' (HeatExchanger.FillJctTypeMDGrid.vb:41-52, HeatExchanger.FillJctTypeGrid.vb:46-62): 1 K, 2 and 3 the curves that read raw data. Check
-    ' valve (CheckValve.ModelDataGridFill.vb:69-85): 0 Cv, 7 Kv, 1 K, 2, 3. Valve (Valve_Cls_A.vb:243-252, SolveMod.TransientUpdate.vb):
+    ' valve (CheckValve.ModelDataGridFill.vb:69-85): 0 Cv, 7 Kv, 1 K, 2, 3. Valve (Valve.CopyJctTypeDataFromGrid.vb:243-252, SolveMod.TransientUpdate.vb):
     ' 0 Cv, 1 K, 7 Kv; the change-parameter rows (ValveInstance.vb, ComponentData.APIInputParameterData.vb) pair the two
     ' with xT and percent open (0, 7), the third takes a zero value (K, 1). Relief valve
     ' (ReliefValve.FillJctTypeMDGrid.vb:29-52, ReliefValve.JctTypeBuildAndPopUp.vb:599, ReliefValve.CopyAndPropertyChecks.vb:444): 0, 7, 1, 5 and 8 with xT, 12 Cd with area;
@@ -5343,7 +5343,7 @@ End Enum
 Public Enum ValveLossTypeEnum
     ValveLossCV = 0 ' the control valve's LossType: 0 Cv, 1 K, 7 Kv (ControlValve.JctTypeGridAndFullyOpenK.vb:105-123)
     ValveLossK = 1
-    valveLossTypeCv = 0 ' the valve's: 0 Cv, 7 Kv (Valve_Cls_A.vb:243-252), 10 equivalent length (Valve.vb:72)
+    valveLossTypeCv = 0 ' the valve's: 0 Cv, 7 Kv (Valve.CopyJctTypeDataFromGrid.vb:243-252), 10 equivalent length (Valve.vb:72)
     valveLossTypeKv = 7
     valveLossTypeEquivLength = 10
     valveLossTypeCvCurveFit = 5 ' the Cv polynomial (lossModelEnum.lossModelCvPolynomial)
@@ -6330,7 +6330,7 @@ Public Enum roughnessTypeEnum
     rtASBESTOS = 5
     rtGLASS = 6
     rtCONSTANT_RESISTANCE = 10
-    Roughness_Table = 3 ' Hazen-Williams: the fitting tables take the pipe's C where RoughnessType is 3 (Valve_Cls_A.vb, Valve.LossFactorAndMultipliers.vb)
+    Roughness_Table = 3 ' Hazen-Williams: the fitting tables take the pipe's C where RoughnessType is 3 (Valve.CopyJctTypeDataFromGrid.vb, Valve.LossFactorAndMultipliers.vb)
     roughnessTypeADIP = 3
     UserEquivSandRough = 10
     UserFriction = 11
@@ -6507,7 +6507,7 @@ Public Enum enumSpecialJctConditions
     specialJctTypeAtmosBC
 End Enum
 
-''' <summary>Used in AssignedFlow_Form_Locomotive.vb.</summary>
+''' <summary>Used in AssignedFlow_Form.ArrangeAndTransientData.vb.</summary>
 Public Enum enumScenarioType
     ComponentSpec
 End Enum
