@@ -230,7 +230,7 @@ Partial Class AnalysisSetup_Form
     ''' toggles them. The flag is then flipped and the label names the next action: starting
     ''' from True, a click collapses and the label becomes "Expand all groups".
     ''' </summary>
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles BTN_CollapseExpand.Click
+    Private Sub BTN_CollapseExpand_Click(sender As Object, e As EventArgs) Handles BTN_CollapseExpand.Click
         CollapseOrExpandAllGroups(Expand)
         Expand = Not Expand
         BTN_CollapseExpand.Text = If(Expand, "Collapse", "Expand") & " all groups"

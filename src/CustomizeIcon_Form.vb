@@ -207,42 +207,42 @@ Friend Class CustomizeIcon_Form
         End Try
     End Sub
 
-    Private Sub ToolStripButton39_Click(sender As Object, e As EventArgs) Handles tbc1.Click
+    Private Sub tbc1_Click(sender As Object, e As EventArgs) Handles tbc1.Click
         tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton38_Click(sender As Object, e As EventArgs) Handles tbc2.Click
+    Private Sub tbc2_Click(sender As Object, e As EventArgs) Handles tbc2.Click
         tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton37_Click(sender As Object, e As EventArgs) Handles tbc3.Click
+    Private Sub tbc3_Click(sender As Object, e As EventArgs) Handles tbc3.Click
         tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton42_Click(sender As Object, e As EventArgs) Handles tbc4.Click
+    Private Sub tbc4_Click(sender As Object, e As EventArgs) Handles tbc4.Click
         tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton5_Click_1(sender As Object, e As EventArgs) Handles tbc5.Click
+    Private Sub tbc5_Click(sender As Object, e As EventArgs) Handles tbc5.Click
         tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton40_Click(sender As Object, e As EventArgs) Handles tbc6.Click
+    Private Sub tbc6_Click(sender As Object, e As EventArgs) Handles tbc6.Click
         tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton41_Click(sender As Object, e As EventArgs) Handles tbc7.Click
+    Private Sub tbc7_Click(sender As Object, e As EventArgs) Handles tbc7.Click
         tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton43_Click(sender As Object, e As EventArgs) Handles tbc8.Click
+    Private Sub tbc8_Click(sender As Object, e As EventArgs) Handles tbc8.Click
         tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
@@ -272,7 +272,7 @@ Friend Class CustomizeIcon_Form
         LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles tbColorPick.Click
+    Private Sub tbColorPick_Click(sender As Object, e As EventArgs) Handles tbColorPick.Click
         tbColorPick.Checked = Not tbColorPick.Checked
         If tbColorPick.Checked Then
             pnlColorsCustom.Visible = True
@@ -305,7 +305,7 @@ Friend Class CustomizeIcon_Form
 
     End Sub
 
-    Private Sub ToolStripButton24_Click(sender As Object, e As EventArgs) Handles tb_Rotate.Click
+    Private Sub tb_Rotate_Click(sender As Object, e As EventArgs) Handles tb_Rotate.Click
         IconRotation = JunctionImages.GetNextRotation(0, 0, IconRotation)
         LoadIcons()
     End Sub

@@ -102,14 +102,14 @@ Friend Class GraphFormatSeries_Form
     pnlLines.Visible = True
   End Sub
 
-  Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+  Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
     ' Styles are written to the annotation before closing; Cancel instead resets every row.
     UpdateAnnotationStyle()
     Me.Close()
     Return
   End Sub
 
-  Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPalette.Click
+  Private Sub btnPalette_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPalette.Click
     frmPallete = New Form
     frmPallete.FormBorderStyle = FormBorderStyle.FixedToolWindow
     frmPallete.ControlBox = False
@@ -147,7 +147,7 @@ Friend Class GraphFormatSeries_Form
     frmPallete.Dispose()
   End Sub
 
-  Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOKPalette.Click
+  Private Sub btnOKPalette_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOKPalette.Click
     frmPallete.Close()
   End Sub
 
@@ -236,7 +236,7 @@ Friend Class GraphFormatSeries_Form
     Close()
   End Sub
 
-  Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelPalette.Click
+  Private Sub btnCancelPalette_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelPalette.Click
     frmPallete.Close()
     Dim UC As GraphFormat_UC
     For n As Integer = 0 To pnlLines.Controls.Count - 1

@@ -718,7 +718,7 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
     End Function
 
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetWorkbookName.Click
+    Private Sub btnGetWorkbookName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetWorkbookName.Click
         GetFileName()
     End Sub
 
@@ -970,7 +970,7 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
     ''' </summary>
     Friend Property ShowScenarioFullPath As Boolean = True
 
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles tbShowScenarioFullPath.Click
+    Private Sub tbShowScenarioFullPath_Click(sender As Object, e As EventArgs) Handles tbShowScenarioFullPath.Click
         ShowScenarioFullPath = tbShowScenarioFullPath.Checked
         Call LoadAll()
     End Sub

@@ -101,7 +101,7 @@ Friend Class IconRotations_UC
         ToolStrip1.Invalidate()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bFont.Click
+    Private Sub bFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bFont.Click
         Dim ff As System.Windows.Forms.FontDialog = New System.Windows.Forms.FontDialog()
         ff.Font = bFont.Font
         ff.AllowVectorFonts = False

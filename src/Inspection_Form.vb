@@ -18,11 +18,11 @@ Friend Class Inspection_Form
     ''' <summary>
     ''' Labels take their own clicks, so each closes the popup itself.
     ''' </summary>
-    Private Sub Label1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDesc.Click
+    Private Sub lblDesc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDesc.Click
         Me.Close()
     End Sub
 
-    Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTitle.Click
+    Private Sub lblTitle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTitle.Click
         Me.Close()
     End Sub
 

@@ -396,7 +396,7 @@ Public Class NewVersionWelcome
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BTN_OK.Click
+    Private Sub BTN_OK_Click(sender As Object, e As EventArgs) Handles BTN_OK.Click
         ' BTN_OK is both AcceptButton and CancelButton, so Enter and Esc also save the choice.
         ' Closing the window any other way does not.
         GeneralPref.ShowNewVersionWelcomeAtStartup = CHK_ShowOnStart.Checked
@@ -410,13 +410,13 @@ Public Class NewVersionWelcome
     ''' <summary>
     ''' The form has no border, so the banner acts as the drag handle.
     ''' </summary>
-    Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Banner.MouseDown
+    Private Sub Banner_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Banner.MouseDown
         Dragging = True
         DragCursorPoint = Cursor.Position
         DragFormPoint = Me.Location
     End Sub
 
-    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Banner.MouseMove
+    Private Sub Banner_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Banner.MouseMove
         If Dragging Then
             ' Moves the form by the cursor's offset from where the drag started. For example, a
             ' cursor moving from (100,100) to (130,90) moves a form at (200,300) to (230,290).
@@ -425,7 +425,7 @@ Public Class NewVersionWelcome
         End If
     End Sub
 
-    Private Sub PictureBox1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Banner.MouseUp
+    Private Sub Banner_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Banner.MouseUp
         Dragging = False
     End Sub
 #Region "Features Class"

@@ -87,7 +87,7 @@ Friend Class PrintPageConfig_Form
 
 #Region "Rectangle Form Code"
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdColor.Click
+    Private Sub cmdColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdColor.Click
         Dim colorDlg As New ColorDialog
         colorDlg.Color = config.LineColor
         If colorDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -203,7 +203,7 @@ Friend Class PrintPageConfig_Form
         AlignButton()
     End Sub
     'change the font in the box
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFont.Click
+    Private Sub cmdFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFont.Click
         Dim floatingFont As New FontDialog
         floatingFont.Font = config.BoxFont
         ' The old font is kept so the preview and text box can be restored if the dialog or
@@ -250,13 +250,13 @@ Friend Class PrintPageConfig_Form
         AlignButton()
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImage.TextChanged
+    Private Sub txtImage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImage.TextChanged
         config.ImagePath = txtImage.Text
         BottomPanel.Refresh()
         AlignButton()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
+    Private Sub chkStretch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
         If Not Loaded Then Exit Sub
         If chkStretch.Checked = True Then
             config.StretchImage = True
@@ -266,7 +266,7 @@ Friend Class PrintPageConfig_Form
         BottomPanel.Refresh()
         AlignButton()
     End Sub
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMidText.TextChanged
+    Private Sub txtMidText_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMidText.TextChanged
         config.BoxMiddleText = txtMidText.Text
         BottomPanel.Refresh()
         AlignButton()

@@ -195,7 +195,7 @@ Partial Class SizingConfigPanel_Form
     ''' This docks the navigation bar at the bottom and shows only the button that moves it back, so
     ''' exactly one dock button is visible. The choice is stored in SizingPrefs.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BTN_DockBottom.Click
+    Private Sub BTN_DockBottom_Click(sender As Object, e As EventArgs) Handles BTN_DockBottom.Click
         PNL_SizingButtonControl.Dock = DockStyle.Bottom
         BTN_DockBottom.Visible = False
         BTN_DockTop.Visible = True
@@ -208,7 +208,7 @@ Partial Class SizingConfigPanel_Form
     ''' This docks the navigation bar at the top, shows only the bottom-dock button, and stores the
     ''' choice in SizingPrefs.
     ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles BTN_DockTop.Click
+    Private Sub BTN_DockTop_Click(sender As Object, e As EventArgs) Handles BTN_DockTop.Click
         PNL_SizingButtonControl.Dock = DockStyle.Top
         BTN_DockBottom.Visible = True
         BTN_DockTop.Visible = False

@@ -140,9 +140,9 @@ Partial Friend Class SizingConfigPanel_Form
                         ' The click handlers are called with Nothing for sender and event args, so
                         ' they must not use either. Orientations other than top and bottom leave
                         ' the layout as it is.
-                        Button1_Click(Nothing, Nothing)
+                        BTN_DockBottom_Click(Nothing, Nothing)
                     ElseIf ComponentData.SizingPrefs.SNPOrientation = sizingPreferences.SNPOrientationEnum.SNPOrientTop Then
-                        Button2_Click(Nothing, Nothing)
+                        BTN_DockTop_Click(Nothing, Nothing)
                     End If
                     ' This True carries into whichever step branch below is checked. A preferences
                     ' change therefore re-toggles steps 1 to 4 and 6 whatever their object type.
@@ -466,13 +466,13 @@ Partial Friend Class SizingConfigPanel_Form
 
     ''' <summary>
     ''' This uses the same orientation mapping as the preferences-change case: bottom calls
-    ''' Button1_Click and top calls Button2_Click. Any other value does nothing.
+    ''' BTN_DockBottom_Click and top calls BTN_DockTop_Click. Any other value does nothing.
     ''' </summary>
     Friend Sub SetSNPOrientation()
         If ComponentData.SizingPrefs.SNPOrientation = sizingPreferences.SNPOrientationEnum.SNPOrientBottom Then
-            Button1_Click(Nothing, Nothing)
+            BTN_DockBottom_Click(Nothing, Nothing)
         ElseIf ComponentData.SizingPrefs.SNPOrientation = sizingPreferences.SNPOrientationEnum.SNPOrientTop Then
-            Button2_Click(Nothing, Nothing)
+            BTN_DockTop_Click(Nothing, Nothing)
         End If
     End Sub
 

@@ -57,7 +57,7 @@ Partial Class TeeWye_Form
         End If
     End Sub
 
-    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles TIM_Spin.Tick
+    Private Sub TIM_Spin_Tick(sender As System.Object, e As System.EventArgs) Handles TIM_Spin.Tick
         If EXE_Mode = False Then
             ' A tick already queued when the timer was stopped is ignored.
             If TIM_Spin.Enabled Then

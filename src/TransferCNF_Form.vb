@@ -118,7 +118,7 @@ Friend Class TransferCNF_Form
         Next
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles chkObjsWithPoints.CheckedChanged
+    Private Sub chkObjsWithPoints_CheckedChanged(sender As Object, e As EventArgs) Handles chkObjsWithPoints.CheckedChanged
         grdCNFObjectsFilterObjectsWithPoints(chkObjsWithPoints.Checked)
     End Sub
     ''' <summary>

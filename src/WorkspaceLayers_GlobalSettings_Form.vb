@@ -275,7 +275,7 @@ Public Class WorkspaceLayers_GlobalSettings_Form
         MNU_Defaults.Show(CType(sender, Control), 0, CType(sender, Button).Height)
     End Sub
 
-    Private Sub Label3_Click(sender As Object, e As EventArgs) Handles LBL_ViolationColor.Click
+    Private Sub LBL_ViolationColor_Click(sender As Object, e As EventArgs) Handles LBL_ViolationColor.Click
         Dim ColorDialog As New System.Windows.Forms.ColorDialog
 
         ColorDialog.Color = GlobalLayerSettings.ViolationColor

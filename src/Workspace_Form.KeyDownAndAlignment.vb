@@ -214,7 +214,7 @@ Partial Class Workspace_Form
 
         DiagramWS.ResetPrintArea(False)
     End Sub
-    Friend Sub TextBox1_Keydown(sender As Object, e As KeyEventArgs) Handles txtZoom.KeyDown
+    Friend Sub txtZoom_KeyDown(sender As Object, e As KeyEventArgs) Handles txtZoom.KeyDown
         If e.KeyCode = Keys.Enter Then
             txtZoom.Text = txtZoom.Text.Replace("%", "")
             ' The entry is taken as an absolute whole percent. "-150%" becomes 150 and gives
