@@ -528,7 +528,7 @@ Partial Module ASME97Steam_Mod
         ' A region number not listed here loads nothing but is still recorded below. The arrays
         ' then keep the previous region's tables under the new key.
         Select Case CurrentRegion
-            Case 1
+            Case RegionOne
 
                 NumInterpValues = 34
                 ReDim CapI(NumInterpValues)
@@ -639,7 +639,7 @@ Partial Module ASME97Steam_Mod
 
             ' Region 2 fills two sets of tables. The Ideal arrays hold 9 single-exponent terms,
             ' and CapI/CapJ/SmallN hold 43 paired-exponent terms.
-            Case 2
+            Case RegionTwo
 
                 NumInterpValuesIdeal = 9
                 ReDim CapJIdeal(NumInterpValuesIdeal)
@@ -796,7 +796,7 @@ Partial Module ASME97Steam_Mod
                 SmallN(42) = 5.5414715350778E-17
                 SmallN(43) = -9.436970724121E-07
 
-            Case 3
+            Case RegionThree
 
                 NumInterpValues = 40
                 ReDim CapI(NumInterpValues)
@@ -925,7 +925,7 @@ Partial Module ASME97Steam_Mod
 
             ' Region 4 resizes only SmallN, to 10 plain coefficients. CapI and CapJ keep their
             ' previous length and values, so callers for this region must read SmallN only.
-            Case 4
+            Case RegionFour
 
                 NumInterpValues = 10
                 ReDim SmallN(NumInterpValues)
@@ -941,7 +941,7 @@ Partial Module ASME97Steam_Mod
                 SmallN(10) = 650.17534844798
 
             ' Like region 2, region 5 fills both sets of tables: 6 Ideal terms and 5 paired terms.
-            Case 5
+            Case RegionFive
 
                 NumInterpValuesIdeal = 6
                 ReDim CapJIdeal(NumInterpValuesIdeal)
