@@ -24,7 +24,7 @@ Partial Class GraphList_Form
             newnode.Tag = gg
             ' The key pairs Index and Name, so folders sort by Index as a number, then by Name.
             ' Two folders with the same Index and Name make Add throw.
-            GroupsSorted.Add(Tuple.Create(CInt(gg.Index), gg.Name), newnode)
+            GroupsSorted.Add(Tuple.Create(gg.Index, gg.Name), newnode)
         Next
 
         Dim GroupsHashtable As New Hashtable
