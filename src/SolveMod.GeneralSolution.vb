@@ -258,7 +258,7 @@ Partial Module SolveMod
                             If DT1 = 0 Or DT2 = 0 Then
                                 LMTD = 0
                             ElseIf DT1 = DT2 Then
-                                LMTD = CSng(Math.Abs(DT1))
+                                LMTD = Math.Abs(DT1)
                             ElseIf Not (Math.Sign(DT1) = Math.Sign(DT2)) Then
                                 LMTD = 0
                             Else
