@@ -30,7 +30,7 @@ Partial Friend Class SizingCostDatabase_UC
         ''' Cells that are not numbers are skipped.
         ''' </summary>
         Friend Function GetModRange(ByVal childRow As Integer) As Object
-            Dim text As String = CStr(grid.TextMatrix(childRow, StateStorage.ModRow.ColumnIndex))
+            Dim text As String = grid.TextMatrix(childRow, StateStorage.ModRow.ColumnIndex)
             If Not IsNumeric(text) Then Return Nothing
             Dim v As Single = CSng(text)
             With StateStorage

@@ -7,7 +7,7 @@ Partial Friend Class SizingCostDatabase_UC
     ''' the range (or default) text and the user is told.
     ''' </summary>
     Private Function ValidateGRDModifyEdit(ByVal row As Integer, ByVal col As Integer, ByVal modType As dbGRDModifyModifierType) As Boolean
-        Dim text As String = CStr(GRD_DBModify.TextMatrix(row, col)).Trim
+        Dim text As String = GRD_DBModify.TextMatrix(row, col).Trim
         Dim rangeText As String = GetRangeStringForModifyGrid(row, col, modType)
         If text = rangeText Then Return True
         Dim value As Double
