@@ -211,8 +211,7 @@ Friend Class TransEventMultiCondition_UC
     End Sub
 
     Private Function AppendSubEventNode(ByVal node As TreeListNode, ByVal sEventID As String) As TreeListNode
-        Dim opNode As TreeListNode = node.Nodes(0)
-        Return tvw_Events.AppendNode(New Object() {EventName(sEventID), sEventID}, opNode)
+        Return tvw_Events.AppendNode(New Object() {EventName(sEventID), sEventID}, node.Nodes(0))
     End Function
 
     ''' <summary>
