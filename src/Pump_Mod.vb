@@ -27,7 +27,7 @@ Friend Module Pump_Mod
     ''' </summary>
     Friend Function PumpCtrlState(ByVal JctIndex As Integer) As Integer
         If JctObj(JctIndex).JctType <> JunctionTypeEnum.PUMP Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateNotPump
-        If JctObj(JctIndex).SpecialCondition = 2 Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateOff
+        If JctObj(JctIndex).SpecialCondition = SpecCondEnum.SPECIAL_OPEN Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateOff
         With JctObj(JctIndex).JPump
             If .IsControlFlowPump Then Return SolveMod.PumpCtrlStateEnum.PumpCtrlStateFlow
             If .IsControlDischargePressurePump Or .IsControlSuctionPressurePump Then
