@@ -125,7 +125,7 @@ Friend Class GraphTilerGroup_UC
         Dim TitleFont As Font
         Dim topLeft, bottomRight As DevExpress.XtraCharts.ControlCoordinates
         Dim topLeftPx As DevExpress.XtraCharts.ControlCoordinates, lastPt As DevExpress.XtraCharts.ControlCoordinates
-        Dim FocusedGraphHinderolTop As DevExpress.XtraCharts.ControlCoordinates
+        Dim FocusedGraphPlotTopLeft As DevExpress.XtraCharts.ControlCoordinates
         Dim FocusedGraphTop As Integer, HeaderHeight As Integer
         Dim showHeader As Boolean
         Dim graphParent As Control
@@ -283,12 +283,12 @@ Friend Class GraphTilerGroup_UC
                     'STACKED GRAPHS
                     If gr.Top = 3 Then
                         If TypeOf (gr.GRA_Data.Diagram) Is DevExpress.XtraCharts.SwiftPlotDiagram Then
-                            FocusedGraphHinderolTop = CType(gr.GRA_Data.Diagram, DevExpress.XtraCharts.SwiftPlotDiagram).DiagramToPoint(gr.GraphAxisX.VisualRange.MinValue, gr.GraphAxisY.VisualRange.MaxValue)
+                            FocusedGraphPlotTopLeft = CType(gr.GRA_Data.Diagram, DevExpress.XtraCharts.SwiftPlotDiagram).DiagramToPoint(gr.GraphAxisX.VisualRange.MinValue, gr.GraphAxisY.VisualRange.MaxValue)
                             ' Pixel top of the top chart's plot, less 20 for its title.
-                            FocusedGraphTop = FocusedGraphHinderolTop.Point.Y - 20
+                            FocusedGraphTop = FocusedGraphPlotTopLeft.Point.Y - 20
                         ElseIf TypeOf (gr.GRA_Data.Diagram) Is DevExpress.XtraCharts.XYDiagram2D Then
-                            FocusedGraphHinderolTop = CType(gr.GRA_Data.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(gr.GraphAxisX.VisualRange.MinValue, gr.GraphAxisY.VisualRange.MaxValue)
-                            FocusedGraphTop = FocusedGraphHinderolTop.Point.Y - 20
+                            FocusedGraphPlotTopLeft = CType(gr.GRA_Data.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(gr.GraphAxisX.VisualRange.MinValue, gr.GraphAxisY.VisualRange.MaxValue)
+                            FocusedGraphTop = FocusedGraphPlotTopLeft.Point.Y - 20
                         End If
                     End If
                     If TypeOf (gr.GRA_Data.Diagram) Is DevExpress.XtraCharts.SwiftPlotDiagram Then
