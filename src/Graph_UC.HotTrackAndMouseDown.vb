@@ -45,9 +45,9 @@ Partial Class Graph_UC
                     txt = txt & DirectCast(Me.GraphAxisY.Title, Title).Text.Trim & ": " & _
                      FormattedNumber(pt.Values(0), den, num, _
                                          OutputData.Digits)
-                    Dim dagilable As String = DirectCast(GRA_Data.Series(jr.point.Series), SeriesBase).LegendText
+                    Dim SeriesLegendText As String = DirectCast(GRA_Data.Series(jr.point.Series), SeriesBase).LegendText
                     ' The series name is prefixed only when the chart has more than one series.
-                    If GRA_Data.Series.Count > 1 Then txt = dagilable & vbCrLf & txt
+                    If GRA_Data.Series.Count > 1 Then txt = SeriesLegendText & vbCrLf & txt
 
                     ' The tip is placed 20 px right of and 40 px above the rect's top-left corner.
                     tt_graph.Show(txt, GRA_Data, New Point(jr.rect.X + 20, jr.rect.Y - 40))
