@@ -534,15 +534,15 @@ Partial Module SolveMod
                 ResetControlledDischargePressureJcts()
 
                 'Reset mapping of known flows
-                For koleg As Integer = 1 To NumSolverLegObjs
-                    With SolverLegObj(koleg)
+                For LegIndex As Integer = 1 To NumSolverLegObjs
+                    With SolverLegObj(LegIndex)
                         ' Set legs are remapped to their known flow because the leg configuration
                         ' may have changed.
                         If .LegType = SolverLegObject.legtypeEnum.legtypeSet Or .LegType = SolverLegObject.legtypeEnum.legtypeSetInternal Or .LegType = SolverLegObject.legtypeEnum.legtypeSetExternal Then
-                            .FlowLeg = FindKnownFlowInLeg(koleg)
+                            .FlowLeg = FindKnownFlowInLeg(LegIndex)
                         End If
                     End With
-                Next koleg
+                Next LegIndex
 
                 'Reset Balanced Relief Control Valves to the average of open and close pressure psig
                 For jctrnum As Integer = 1 To ComponentData.NumberOfComponentTypes(liComponentTypeNumber.aReliefValve)
