@@ -554,19 +554,19 @@ Partial Module Junction_Mod
 
         'By definition Gridtype 1 and 3 result in a choice; 2, 4 or 6 does not
         Dim TypeCnt As Integer
-        Dim bFirumPass As Boolean = True
+        Dim bFirstPass As Boolean = True
 
 
         Select Case GridType
             Case 1        'Flow
                 For TypeCnt = 0 To 3
-                    If bFirumPass = False Then tStr = tStr & cDiv
+                    If bFirstPass = False Then tStr = tStr & cDiv
                     ' With IsPump, indices 2 and 3 still get their separator but no text, so the
                     ' list keeps four positions, e.g. "A|B||".
                     If IsPump = False Or TypeCnt <= 1 Then
                         tStr = tStr & FlowParameterText(TypeCnt)
                     End If
-                    bFirumPass = False
+                    bFirstPass = False
                 Next
 
             Case 2        'flow constant
@@ -589,7 +589,7 @@ Partial Module Junction_Mod
             Case 3 'Pressure
                 'returns string of parameters
                 For TypeCnt = 1 To 1
-                    If bFirumPass = False Then tStr = tStr & cDiv
+                    If bFirstPass = False Then tStr = tStr & cDiv
                     If IsPump = True Then
                         'Reverse sign for showing head rise
                         tStr = tStr & PressureParameterText(TypeCnt, 1)
@@ -598,7 +598,7 @@ Partial Module Junction_Mod
                     Else
                         tStr = tStr & PressureParameterText(TypeCnt)
                     End If
-                    bFirumPass = False
+                    bFirstPass = False
                 Next
 
             Case 4       ' Pressure constant
@@ -622,9 +622,9 @@ Partial Module Junction_Mod
 
             Case 5  'Efficiency P|Kw
                 For TypeCnt = 0 To 1
-                    If bFirumPass = False Then tStr = tStr & cDiv
+                    If bFirstPass = False Then tStr = tStr & cDiv
                     tStr = tStr & EfficiencyParameterText(TypeCnt, 0)
-                    bFirumPass = False
+                    bFirstPass = False
                 Next
 
             Case 6 'Efficiency Constants"
