@@ -1517,7 +1517,7 @@ Friend Class AssignedPressure
 
         Dim StartLine As Integer
         Dim ArrayIndex As Integer
-        Dim TortusIndex As Integer
+        Dim MatchCount As Integer
 
         'decode PrevLineNumber argument into packet linenumber from last call
         If PrevLineNumber < 0 Then
@@ -1532,13 +1532,13 @@ Friend Class AssignedPressure
             Exit Sub
         End If
 
-        TortusIndex = 0
+        MatchCount = 0
         For ArrayIndex = StartLine To mvarNumPropDefs
             ' Outside counting mode, a miss on the last entry also ends the walk with
             ' PrevLineNumber 0 and an empty string.
             If mvarPropDefStatus(ArrayIndex) = ReturnStatus Or ReturnStatus = 2 Then
                 If PrevLineNumber < 0 Then
-                    TortusIndex = TortusIndex + 1
+                    MatchCount = MatchCount + 1
                 Else
                     If DefinitionOnly Then
                         DefinedString = mvarPropDefString(ArrayIndex)
@@ -1563,7 +1563,7 @@ Friend Class AssignedPressure
 
         ' Counting mode: the caller gets the number of matches instead of a string.
         If PrevLineNumber < 0 Then
-            PrevLineNumber = TortusIndex
+            PrevLineNumber = MatchCount
             DefinedString = ""
         End If
 
