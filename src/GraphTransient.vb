@@ -250,10 +250,10 @@ Friend Class GraphTransient
     End Sub
 
     Private Sub Class_Terminate_Renamed()
-        Dim ClearZomg As Boolean = True
-        ClearProfileFlowPaths(ClearZomg)
-        ClearZomg = True
-        ClearGradelineFlowPaths(ClearZomg)
+        Dim ClearZero As Boolean = True
+        ClearProfileFlowPaths(ClearZero)
+        ClearZero = True
+        ClearGradelineFlowPaths(ClearZero)
     End Sub
 
 
