@@ -21,7 +21,7 @@ Partial Module Graphics
         Dim VRUnitsString As String
         Dim ctr As Integer
         Dim j As Integer
-        Dim CurrentOurygrtop_Param As Integer
+        Dim CurrentParamID As Integer
         Dim UsesUnits As Boolean
         Dim CurrentVRImage As Integer = Graphics.VisualOutput.CurrentVRImage
         Dim NumParams() As Integer
@@ -40,9 +40,9 @@ Partial Module Graphics
         Dim isFirstJunction As Boolean = True
         Dim numAllSelectedJuncs As Integer = 0
         For ctr = 1 To NumParams(CurrentVRImage)
-            CurrentOurygrtop_Param = OutputParamIDs(CurrentVRImage, ctr)
+            CurrentParamID = OutputParamIDs(CurrentVRImage, ctr)
             ' Dictionary.Add throws if the same parameter ID appears twice in the image's list.
-            VRParamValuesByParam.Add(CurrentOurygrtop_Param, New Dictionary(Of Integer, String))
+            VRParamValuesByParam.Add(CurrentParamID, New Dictionary(Of Integer, String))
             For j = 1 To MaxJctIndex
                 Select Case GroupEnum
                     Case ComponentData.OutputParamGroupEnum.paramGroupJct, ComponentData.OutputParamGroupEnum.paramGroupJctTransient
@@ -57,13 +57,13 @@ Partial Module Graphics
                         ' Each entry starts as the label text, or "" if the label is empty. The
                         ' value is appended later, so this entry must exist before the output
                         ' section runs.
-                        VRParamValuesByParam(CurrentOurygrtop_Param).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentOurygrtop_Param).VRText), "", OutputParams(CurrentOurygrtop_Param).VRText))
+                        VRParamValuesByParam(CurrentParamID).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentParamID).VRText), "", OutputParams(CurrentParamID).VRText))
                     Case ComponentData.OutputParamGroupEnum.paramGroupPmpSmry, ComponentData.OutputParamGroupEnum.paramGroupPmpTransient
                         If JctObj(j).JctType = JunctionEnum.jctPump Then
                             If isFirstJunction Then
                                 numAllSelectedJuncs += 1
                             End If
-                            VRParamValuesByParam(CurrentOurygrtop_Param).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentOurygrtop_Param).VRText), "", OutputParams(CurrentOurygrtop_Param).VRText))
+                            VRParamValuesByParam(CurrentParamID).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentParamID).VRText), "", OutputParams(CurrentParamID).VRText))
 
                         End If
                     Case ComponentData.OutputParamGroupEnum.paramGroupValveSmry, ComponentData.OutputParamGroupEnum.paramGroupValveTransient
@@ -73,14 +73,14 @@ Partial Module Graphics
                             If isFirstJunction Then
                                 numAllSelectedJuncs += 1
                             End If
-                            VRParamValuesByParam(CurrentOurygrtop_Param).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentOurygrtop_Param).VRText), "", OutputParams(CurrentOurygrtop_Param).VRText))
+                            VRParamValuesByParam(CurrentParamID).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentParamID).VRText), "", OutputParams(CurrentParamID).VRText))
                         End If
                     Case ComponentData.OutputParamGroupEnum.paramGroupHexSmry, ComponentData.OutputParamGroupEnum.paramGroupHexTransient
                         If JctObj(j).JctType = JunctionEnum.jctHeatExchanger Then
                             If isFirstJunction Then
                                 numAllSelectedJuncs += 1
                             End If
-                            VRParamValuesByParam(CurrentOurygrtop_Param).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentOurygrtop_Param).VRText), "", OutputParams(CurrentOurygrtop_Param).VRText))
+                            VRParamValuesByParam(CurrentParamID).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentParamID).VRText), "", OutputParams(CurrentParamID).VRText))
 
                         End If
                     Case ComponentData.OutputParamGroupEnum.paramGroupTankSmry, ComponentData.OutputParamGroupEnum.paramGroupTankTransient
@@ -88,14 +88,14 @@ Partial Module Graphics
                             If isFirstJunction Then
                                 numAllSelectedJuncs += 1
                             End If
-                            VRParamValuesByParam(CurrentOurygrtop_Param).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentOurygrtop_Param).VRText), "", OutputParams(CurrentOurygrtop_Param).VRText))
+                            VRParamValuesByParam(CurrentParamID).Add(j, If(String.IsNullOrEmpty(OutputParams(CurrentParamID).VRText), "", OutputParams(CurrentParamID).VRText))
                         End If
                 End Select
 
             Next j
             ' These view-preference units are used only when the junction image shows all
             ' junctions. Every other case looks the units up per object type.
-            VRUnits.Add(CurrentOurygrtop_Param, OutputParamUnits(CurrentVRImage, ctr))
+            VRUnits.Add(CurrentParamID, OutputParamUnits(CurrentVRImage, ctr))
 
             'CodeChange 11.0.23
             'Initialize from the set flag above to prevent this value from changing
@@ -151,32 +151,32 @@ Partial Module Graphics
                 End If
             Next paramId
         Else
-            ' The loop variable reuses CurrentOurygrtop_Param, so after this loop it no longer
+            ' The loop variable reuses CurrentParamID, so after this loop it no longer
             ' holds the last parameter from the first loop.
-            For Each CurrentOurygrtop_Param In VRParamValuesByParam.Keys
+            For Each CurrentParamID In VRParamValuesByParam.Keys
                 Dim arrIntegerPID(numAllSelectedJuncs) As Integer
                 Dim ctrThroughAllSelectedjunctions As Integer = 1
-                For Each allSelectedJunctionID As Integer In VRParamValuesByParam(CurrentOurygrtop_Param).Keys
+                For Each allSelectedJunctionID As Integer In VRParamValuesByParam(CurrentParamID).Keys
                     arrIntegerPID(ctrThroughAllSelectedjunctions) = allSelectedJunctionID
                     ctrThroughAllSelectedjunctions = ctrThroughAllSelectedjunctions + 1
                 Next
 
-                If OutputParams(CurrentOurygrtop_Param).TextOnlyOutput Then
+                If OutputParams(CurrentParamID).TextOnlyOutput Then
                     Dim OutputTextLine(MaxJctIndex) As String
                     Select Case GroupEnum
                         Case ComponentData.OutputParamGroupEnum.paramGroupJct, ComponentData.OutputParamGroupEnum.paramGroupJctTransient
-                            SolveMod.GetJctInputVars(OutputTextLine, CurrentOurygrtop_Param, 0)
+                            SolveMod.GetJctInputVars(OutputTextLine, CurrentParamID, 0)
                         Case ComponentData.OutputParamGroupEnum.paramGroupPmpSmry, ComponentData.OutputParamGroupEnum.paramGroupPmpTransient
-                            SolveMod.GetPumpSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param, 0)
+                            SolveMod.GetPumpSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentParamID, 0)
                         Case ComponentData.OutputParamGroupEnum.paramGroupValveSmry, ComponentData.OutputParamGroupEnum.paramGroupValveTransient
-                            SolveMod.GetValveSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param, Nothing, TimeStep)
+                            SolveMod.GetValveSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentParamID, Nothing, TimeStep)
                         Case ComponentData.OutputParamGroupEnum.paramGroupHexSmry, ComponentData.OutputParamGroupEnum.paramGroupHexTransient
-                            SolveMod.GetHexSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param, 0)
+                            SolveMod.GetHexSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentParamID, 0)
                         Case ComponentData.OutputParamGroupEnum.paramGroupTankSmry, ComponentData.OutputParamGroupEnum.paramGroupTankTransient
-                            SolveMod.GetTankSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentOurygrtop_Param, 0)
+                            SolveMod.GetTankSumTextOnlyVars(numAllSelectedJuncs, arrIntegerPID, OutputTextLine, CurrentParamID, 0)
                     End Select
                     For ctr = 1 To numAllSelectedJuncs
-                        VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)), OutputTextLine(ctr))
+                        VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)), OutputTextLine(ctr))
                     Next ctr
                 Else
                     'OK, now we know that the current parameter IS a number of some sort
@@ -186,19 +186,19 @@ Partial Module Graphics
                     '    the junction's units (if paramGroupjct, this will be the preferred units
                     '    anyway, but for the summaries this will be the units of whatever is listed
                     '    as the factor column unit).
-                    With OutputParams(CurrentOurygrtop_Param)
+                    With OutputParams(CurrentParamID)
                         If .UsesUnits Then
                             UsesUnits = True
                             ' When the junction image lists all junctions, the per-parameter view
                             ' units apply to every junction.
                             If CurrentVRImage = VRSourceEnum.paramSourceJctParams And VisualOutput.VRParamFilter(VRSourceEnum.paramSourceJctParams) = VRFilterSummaryEnum.vSortAllJuncs Then
                                 'In this case, we know that the paramGroupjct VRUnits will be equal to the preferred units (or "").
-                                VRUnitsString = VRUnits(CurrentOurygrtop_Param)
+                                VRUnitsString = VRUnits(CurrentParamID)
 
                             Else
                                 'OK, in this case, only the first junction (if there is one)
                                 '   will have the right units, all the others may be different.
-                                VRUnitsString = Output_Mod.GetOutputUnitsForType(ObjType, CurrentOurygrtop_Param)
+                                VRUnitsString = Output_Mod.GetOutputUnitsForType(ObjType, CurrentParamID)
 
                             End If
                             ' This falls back to the preferred units for the unit type when the
@@ -216,21 +216,21 @@ Partial Module Graphics
                     End With
                     Select Case GroupEnum
                         Case ComponentData.OutputParamGroupEnum.paramGroupJct, ComponentData.OutputParamGroupEnum.paramGroupJctTransient
-                            SolveMod.GetJctOutputVars(OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, True, TimeStep,,, CallFromRun)
+                            SolveMod.GetJctOutputVars(OLDVals, CurrentParamID, VRUnitsString, 0, True, TimeStep,,, CallFromRun)
                         Case ComponentData.OutputParamGroupEnum.paramGroupPmpSmry, ComponentData.OutputParamGroupEnum.paramGroupPmpTransient
-                            SolveMod.GetPumpSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, SolveMod.ViscousPumpCorrectionsExist, , TimeStep)
+                            SolveMod.GetPumpSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentParamID, VRUnitsString, 0, SolveMod.ViscousPumpCorrectionsExist, , TimeStep)
                         Case ComponentData.OutputParamGroupEnum.paramGroupValveSmry, ComponentData.OutputParamGroupEnum.paramGroupValveTransient
-                            SolveMod.GetValveSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, , TimeStep)
+                            SolveMod.GetValveSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentParamID, VRUnitsString, 0, , TimeStep)
                         Case ComponentData.OutputParamGroupEnum.paramGroupHexSmry, ComponentData.OutputParamGroupEnum.paramGroupHexTransient
-                            SolveMod.GetHexSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, , TimeStep)
+                            SolveMod.GetHexSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentParamID, VRUnitsString, 0, , TimeStep)
                         Case ComponentData.OutputParamGroupEnum.paramGroupTankSmry, ComponentData.OutputParamGroupEnum.paramGroupTankTransient
-                            SolveMod.GetTankSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentOurygrtop_Param, VRUnitsString, 0, , TimeStep)
+                            SolveMod.GetTankSumOutputVars(numAllSelectedJuncs, arrIntegerPID, OLDVals, CurrentParamID, VRUnitsString, 0, , TimeStep)
                     End Select
-                    If OutputParams(CurrentOurygrtop_Param).UsesUnits Then
+                    If OutputParams(CurrentParamID).UsesUnits Then
                         ' This runs only after the values have been fetched, so they are requested
                         ' in VRUnitsString's own unit and only the label shown next to them is
                         ' swapped for the custom display name.
-                        VRUnitsString = GetCustomDisplayUnit(OutputParams(CurrentOurygrtop_Param).UnitType, VRUnitsString)
+                        VRUnitsString = GetCustomDisplayUnit(OutputParams(CurrentParamID).UnitType, VRUnitsString)
                     End If
 
                     For ctr = 1 To numAllSelectedJuncs
@@ -240,25 +240,25 @@ Partial Module Graphics
                         If UsesUnits And OLDVals(ctr) > GetSpecialOutputFlags() And VisualOutput.ShowUnits Then
                             ' After a run, a space separates the label from the value. The
                             ' input-data branch above adds no space.
-                            VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)), " ", FormattedNumber(OLDVals(ctr), OLDVals(ctr), OLDVals(ctr), VisualOutput.Digits))
+                            VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)), " ", FormattedNumber(OLDVals(ctr), OLDVals(ctr), OLDVals(ctr), VisualOutput.Digits))
                         ElseIf UsesUnits And OLDVals(ctr) > GetSpecialOutputFlags() Then
-                            VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)), " ", FormattedNumber(OLDVals(ctr), OLDVals(ctr), OLDVals(ctr), VisualOutput.Digits), " ", VRUnitsString)
+                            VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)), " ", FormattedNumber(OLDVals(ctr), OLDVals(ctr), OLDVals(ctr), VisualOutput.Digits), " ", VRUnitsString)
                         ElseIf Not UsesUnits And OLDVals(ctr) > GetSpecialOutputFlags() Then
-                            VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)), " ", FormattedNumber(OLDVals(ctr), OLDVals(ctr), OLDVals(ctr), VisualOutput.Digits))
+                            VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)), " ", FormattedNumber(OLDVals(ctr), OLDVals(ctr), OLDVals(ctr), VisualOutput.Digits))
                         Else
                             ' A junction with a non-zero SolutionStatus shows "No Solution" rather
                             ' than NA, so an unsolved junction is not mistaken for a parameter
                             ' that does not apply.
                             If JctObj(arrIntegerPID(ctr)).SolutionStatus <> 0 Then
-                                VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)), " ", ToLowerAFT(LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupJCT_STATUS, "No Solution")))
+                                VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)), " ", ToLowerAFT(LanguageObj.GetLangString(GlobalDeclarations.LangGroupEnum.langgroupJCT_STATUS, "No Solution")))
                             Else
-                                VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentOurygrtop_Param)(arrIntegerPID(ctr)), " ", ToLowerAFT(GetSpecialOutputTextNA()))
+                                VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)) = String.Concat(VRParamValuesByParam(CurrentParamID)(arrIntegerPID(ctr)), " ", ToLowerAFT(GetSpecialOutputTextNA()))
                             End If
                         End If
                     Next ctr
                 End If
 
-            Next CurrentOurygrtop_Param
+            Next CurrentParamID
         End If
         ' Junctions are listed even when no value could be produced; in that case their text is
         ' just the label.
