@@ -1375,26 +1375,26 @@ Friend Class GeneralComponent
                 If LossType <= LOSS_CONSTANT_K Then
                     Return "N/A"
                 ElseIf CurveFitType = 1 Or CurveFitType = -2 Then
-                    Dim LozzStr As String = ""
+                    Dim ConstantsStr As String = ""
                     Dim JctRawDataSet As RawDataSet = Nothing
                     For IDX As Integer = 0 To 4
                         ' The index runs to 4 for five constants; entries beyond NumCurveFitConsts
                         ' show as 0, which CurveFitConstant returns for them.
-                        If IDX <> 0 Then LozzStr &= ", "
-                        LozzStr &= ToSTR(CurveFitConstant(IDX))
+                        If IDX <> 0 Then ConstantsStr &= ", "
+                        ConstantsStr &= ToSTR(CurveFitConstant(IDX))
                     Next
                     ' The header names and curve type are set on the data set returned by
                     ' RawDataManager, and that same set is returned.
                     JctRawDataSet = RawDataManager(RawDataManager.GetDataSetIndex(ParentJct.RawDataFileName))
                     If JctRawDataSet Is Nothing Then
-                        Return LozzStr
+                        Return ConstantsStr
                     Else
                         JctRawDataSet.HeaderColumnNames.Clear()
                         JctRawDataSet.HeaderColumnNames.Add("")
                         JctRawDataSet.HeaderColumnNames.Add("Flow")
                         JctRawDataSet.HeaderColumnNames.Add("Head/Pressure")
                         JctRawDataSet.CurveType = CurveFitType
-                        Return Tuple.Create(LozzStr, JctRawDataSet)
+                        Return Tuple.Create(ConstantsStr, JctRawDataSet)
                     End If
                 ElseIf CurveFitType = 2 Then ' chart
                     Dim JctRawDataSet As RawDataSet = Nothing
