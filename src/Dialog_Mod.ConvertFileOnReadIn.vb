@@ -740,23 +740,23 @@ ErrTrap:
         StreamWriter.WriteLine("MDDisplayType= " & ToSTR(CInt(ComponentData.MDPref.MDDisplayType)))
 
         'Scenario colors data
-        Dim Booky As String
+        Dim PrefLine As String
         ' Holds the count followed by each color as an OLE color. For example, two colors, red and
         ' lime, give "MDScenario Colors= 2,255,65280". JctType is reused here as the color index.
-        Booky = "MDScenario Colors= " & ToSTR(ComponentData.MDPref.NumScenarioColors)
+        PrefLine = "MDScenario Colors= " & ToSTR(ComponentData.MDPref.NumScenarioColors)
         For JctType = 1 To ComponentData.MDPref.NumScenarioColors
-            Booky = Booky & "," & ToSTR(System.Drawing.ColorTranslator.ToOle(ComponentData.MDPref.ScenarioColors(JctType)))
+            PrefLine = PrefLine & "," & ToSTR(System.Drawing.ColorTranslator.ToOle(ComponentData.MDPref.ScenarioColors(JctType)))
         Next
-        StreamWriter.WriteLine(Booky)
+        StreamWriter.WriteLine(PrefLine)
 
         ' Grid colors are stored as OLE color integers, like the scenario colors.
-        Booky = "GridHeaderColor= " & ToSTR(System.Drawing.ColorTranslator.ToOle(ComponentData.MDPref.HeaderColor))
-        StreamWriter.WriteLine(Booky)
-        Booky = "GridFixedColumnColor= " & ToSTR(System.Drawing.ColorTranslator.ToOle(ComponentData.MDPref.FixedColColor))
-        StreamWriter.WriteLine(Booky)
+        PrefLine = "GridHeaderColor= " & ToSTR(System.Drawing.ColorTranslator.ToOle(ComponentData.MDPref.HeaderColor))
+        StreamWriter.WriteLine(PrefLine)
+        PrefLine = "GridFixedColumnColor= " & ToSTR(System.Drawing.ColorTranslator.ToOle(ComponentData.MDPref.FixedColColor))
+        StreamWriter.WriteLine(PrefLine)
 
-        Booky = "ShowGridsBW= " & CBooleanWrite(CBool(ToSTR(ComponentData.MDPref.ShowGridsBW)))
-        StreamWriter.WriteLine(Booky)
+        PrefLine = "ShowGridsBW= " & CBooleanWrite(CBool(ToSTR(ComponentData.MDPref.ShowGridsBW)))
+        StreamWriter.WriteLine(PrefLine)
 
         StreamWriter.WriteLine("MDChangeType= " & ToSTR(ComponentData.MDPref.DataChangeType))
         StreamWriter.WriteLine("MDChangeColor= " & ToSTR(System.Drawing.ColorTranslator.ToOle(ComponentData.MDPref.DataChangeColor)))
