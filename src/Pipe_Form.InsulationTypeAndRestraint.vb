@@ -452,10 +452,10 @@ Partial Friend Class Pipe_Form
 	Private Sub CMB_RestraintType_SelectedIndexChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles CMB_RestraintType.SelectedIndexChanged
 		
 		Dim p_Ratio As Single
-		Dim Rockth As Single
+		Dim WallThickness As Single
 		Dim D As Single
 		Dim E As Single
-		Dim Larg_braod_ADJ As Single
+		Dim RockSoilRigidity As Single
 		Dim riprapDepthAdj As Single
 		Dim selectedRestraintType As pipeRestraintEnum
 		
@@ -467,7 +467,7 @@ Partial Friend Class Pipe_Form
 		' CalcC1.
 		If Not String.IsNullOrEmpty(CMB_WallThicknessUnits.Text) Then
 			If Not String.IsNullOrEmpty(TXT_WallThickness.Text) Then
-				Rockth = CommonNumbers.CSingle(TXT_WallThickness.Text) * Units_Mod.Convert_To_Feet(CMB_WallThicknessUnits.Text)
+				WallThickness = CommonNumbers.CSingle(TXT_WallThickness.Text) * Units_Mod.Convert_To_Feet(CMB_WallThicknessUnits.Text)
 			End If
 		End If
 		If Not String.IsNullOrEmpty(CMB_InnerDiameterUnits.Text) Then
@@ -475,10 +475,10 @@ Partial Friend Class Pipe_Form
 		End If
 		p_Ratio = CommonNumbers.CSingle(TXT_PoissonRatio.Text)
 		
-		' E and Larg_braod_ADJ stay -1 unless the type is tunnel lined or detailed buried pipe and
+		' E and RockSoilRigidity stay -1 unless the type is tunnel lined or detailed buried pipe and
 		' the matching unit box has text.
 		E = -1
-		Larg_braod_ADJ = -1
+		RockSoilRigidity = -1
 		' Under Option Compare Text this match ignores case. The user-specified entry leaves C1
 		' editable and skips CalcC1.
 		If CMB_RestraintType.Text = "(User Specified)" Then
@@ -530,7 +530,7 @@ Partial Friend Class Pipe_Form
 													  CMB_ModulusElasticityUnits.Text, "")
 					End If
 					If Not String.IsNullOrEmpty(CMB_RockSoilModRigidityUnits.Text) Then
-						Larg_braod_ADJ = Units_Mod.ConvertPressure(CommonNumbers.CSingle(TXT_RockSoilModRigidity.Text), _
+						RockSoilRigidity = Units_Mod.ConvertPressure(CommonNumbers.CSingle(TXT_RockSoilModRigidity.Text), _
 																   CMB_RockSoilModRigidityUnits.Text, "")
 					End If
 					
@@ -571,7 +571,7 @@ Partial Friend Class Pipe_Form
 					FRM_Wavespeed.Height = 177
 			End Select
 			
-			riprapDepthAdj = CalcC1(CMB_RestraintType.RENVEVIAListSelectedValue, p_Ratio, Rockth, D, E, Larg_braod_ADJ)
+			riprapDepthAdj = CalcC1(CMB_RestraintType.RENVEVIAListSelectedValue, p_Ratio, WallThickness, D, E, RockSoilRigidity)
 			' C1 is cleared and locked first, then filled only with a positive result, so a zero
 			' or negative result leaves it blank.
 			TXT_C1.Text = ""
