@@ -456,7 +456,7 @@ Partial Friend Class Pipe_Form
 		Dim D As Single
 		Dim E As Single
 		Dim RockSoilRigidity As Single
-		Dim riprapDepthAdj As Single
+		Dim CalculatedC1 As Single
 		Dim selectedRestraintType As pipeRestraintEnum
 		
 		If Not CMB_RestraintType.Enabled Then 'Potentially when the restraint type changes in standard units, the box is locked and changed value does not reflect on the screen.
@@ -571,12 +571,12 @@ Partial Friend Class Pipe_Form
 					FRM_Wavespeed.Height = 177
 			End Select
 			
-			riprapDepthAdj = CalcC1(CMB_RestraintType.RENVEVIAListSelectedValue, p_Ratio, WallThickness, D, E, RockSoilRigidity)
+			CalculatedC1 = CalcC1(CMB_RestraintType.RENVEVIAListSelectedValue, p_Ratio, WallThickness, D, E, RockSoilRigidity)
 			' C1 is cleared and locked first, then filled only with a positive result, so a zero
 			' or negative result leaves it blank.
 			TXT_C1.Text = ""
 			EnableTextBox(TXT_C1, False, False, False)
-			If riprapDepthAdj > 0 Then TXT_C1.Text = FormatStandard(riprapDepthAdj)
+			If CalculatedC1 > 0 Then TXT_C1.Text = FormatStandard(CalculatedC1)
 			
 		End If
 		'UPGRADE_WARNING: Couldn't resolve default property of object ToggleHighlightTwice(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
