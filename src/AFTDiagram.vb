@@ -2265,9 +2265,9 @@ Imports Northwoods.Go.Draw
         If AFTPipeDrawStyle = AFTPipeDrawStyleEnum.Isometric Then
             Dim centermoved = False
 
-            Dim lnvip As Single = Single.MaxValue
-            Dim lppip As Single
-            Dim lpip2 As New PointF(AFTRotationOrigin.X, AFTRotationOrigin.Y)
+            Dim NearestDistance As Single = Single.MaxValue
+            Dim JctDistance As Single
+            Dim NearestCenter As New PointF(AFTRotationOrigin.X, AFTRotationOrigin.Y)
 
             For Each o In Selection
                 If TypeOf o Is AFTDiagramImage Then
@@ -2278,17 +2278,17 @@ Imports Northwoods.Go.Draw
                         Exit For
                     End If
 
-                    lppip = CType(Math.Abs(AFTDiagramPipeRealLink.Distance(j.Center, AFTRotationOrigin)), Single)
-                    If lppip < lnvip Then
-                        lpip2 = j.Center
-                        lnvip = lppip
+                    JctDistance = CType(Math.Abs(AFTDiagramPipeRealLink.Distance(j.Center, AFTRotationOrigin)), Single)
+                    If JctDistance < NearestDistance Then
+                        NearestCenter = j.Center
+                        NearestDistance = JctDistance
                     End If
                 End If
             Next
 
             If centermoved Then
-            ElseIf lnvip < Grid.Size.Width Then
-                AFTRotationOrigin = lpip2
+            ElseIf NearestDistance < Grid.Size.Width Then
+                AFTRotationOrigin = NearestCenter
             End If
         End If
 
