@@ -451,22 +451,22 @@ Partial Friend Class Print_Form
             Dim pd As Printing.PrintDocument = Me.C1PrintPreviewControl1.Document
             If sender Is Me.tsb_Landscape Then
                 If Me.tsb_Landscape.Checked Then
-                    Dim settcxf As Printing.PageSettings = pd.DefaultPageSettings
-                    settcxf.Landscape = True
+                    Dim DefaultSettings As Printing.PageSettings = pd.DefaultPageSettings
+                    DefaultSettings.Landscape = True
                     Me.tsb_Portrait.Checked = False
                 Else
-                    Dim settcxf As Printing.PageSettings = pd.DefaultPageSettings
-                    settcxf.Landscape = False
+                    Dim DefaultSettings As Printing.PageSettings = pd.DefaultPageSettings
+                    DefaultSettings.Landscape = False
                     Me.tsb_Portrait.Checked = True
                 End If
             Else
                 If Me.tsb_Portrait.Checked Then
-                    Dim settcxf As Printing.PageSettings = pd.DefaultPageSettings
-                    settcxf.Landscape = False
+                    Dim DefaultSettings As Printing.PageSettings = pd.DefaultPageSettings
+                    DefaultSettings.Landscape = False
                     Me.tsb_Landscape.Checked = False
                 Else
-                    Dim settcxf As Printing.PageSettings = pd.DefaultPageSettings
-                    settcxf.Landscape = True
+                    Dim DefaultSettings As Printing.PageSettings = pd.DefaultPageSettings
+                    DefaultSettings.Landscape = True
                     Me.tsb_Landscape.Checked = True
                 End If
             End If
