@@ -141,15 +141,15 @@ Partial Module SOLVMOD2
             Exit Sub
         End If
 
-        Dim FluidIndexForn2 As Integer
-        Dim FluidIndexForo2 As Integer
+        Dim FluidIndexForWater As Integer
+        Dim FluidIndexForDryAir As Integer
         Dim PipeIndex As Integer
         Dim LegIndex As Integer
-        FluidIndexForn2 = RefProp.GetCompositionArrayIndexOfFluid("Water")
-        FluidIndexForo2 = RefProp.GetCompositionArrayIndexOfFluid("Air (dry)")
+        FluidIndexForWater = RefProp.GetCompositionArrayIndexOfFluid("Water")
+        FluidIndexForDryAir = RefProp.GetCompositionArrayIndexOfFluid("Air (dry)")
 
         ' If neither fluid is part of the composition array, there is nothing to check.
-        If FluidIndexForn2 = -1 And FluidIndexForo2 = -1 Then
+        If FluidIndexForWater = -1 And FluidIndexForDryAir = -1 Then
             Exit Sub
         Else
             For LegIndex = 1 To SolveMod.NumSolverLegObjs
@@ -159,9 +159,9 @@ Partial Module SOLVMOD2
                         PipeIndex = .PipeIndex(1)
                         ' A fraction of exactly 1.0 is a pure fluid, not a mixture, so it is
                         ' excluded. Water warns from 0.05 mole fraction upward.
-                        If FluidIndexForn2 <> -1 _
-                                      AndAlso GlobalDeclarations.PipeObj(PipeIndex).FluidComposition(FluidIndexForn2) < 1.0 _
-                                      AndAlso GlobalDeclarations.PipeObj(PipeIndex).FluidComposition(FluidIndexForn2) >= 0.05 Then
+                        If FluidIndexForWater <> -1 _
+                                      AndAlso GlobalDeclarations.PipeObj(PipeIndex).FluidComposition(FluidIndexForWater) < 1.0 _
+                                      AndAlso GlobalDeclarations.PipeObj(PipeIndex).FluidComposition(FluidIndexForWater) >= 0.05 Then
                             Dim errorMessage As New List(Of String)
                             '1013=DynamicMixingOver5MolePercentH2O
                             GlobalDeclarations.MessageManager.addMessage(CodeBase.MessageMgr.messageTypeEnum.DynamicMixingOver5MolePercentH2O, errorMessage, -1, False)
@@ -169,9 +169,9 @@ Partial Module SOLVMOD2
                             ' before dry air on each leg, and once either fires the scan stops, so
                             ' the other message cannot follow.
                             Exit For
-                        ElseIf FluidIndexForo2 <> -1 _
-                                      AndAlso GlobalDeclarations.PipeObj(PipeIndex).FluidComposition(FluidIndexForo2) < 1.0 _
-                                      AndAlso GlobalDeclarations.PipeObj(PipeIndex).FluidComposition(FluidIndexForo2) > 0.0 Then
+                        ElseIf FluidIndexForDryAir <> -1 _
+                                      AndAlso GlobalDeclarations.PipeObj(PipeIndex).FluidComposition(FluidIndexForDryAir) < 1.0 _
+                                      AndAlso GlobalDeclarations.PipeObj(PipeIndex).FluidComposition(FluidIndexForDryAir) > 0.0 Then
                             Dim errorMessage As New List(Of String)
                             '1014=DynamicMixingWithDryAir
                             GlobalDeclarations.MessageManager.addMessage(CodeBase.MessageMgr.messageTypeEnum.DynamicMixingWithDryAir, errorMessage, -1, False)
