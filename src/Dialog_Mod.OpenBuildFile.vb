@@ -129,7 +129,7 @@ Partial Module Dialog_Mod
             Exit Sub
         End If
 
-        Dim FileModquateBex As Int32 = 0
+        Dim AllRequired As Int32 = 0
         Dim OpenedDemo2File As Boolean = False
 
         ' A positive result rejects the file. A negative result marks a demo file, and -2 is a
@@ -293,7 +293,7 @@ Partial Module Dialog_Mod
         'NEW FILE STUFF
         NEWLoadHeadingData(FileNum, temp, chapter_number)
         If chapter_number > 0 Then
-            Call ToolboxPrefRead(FileModquateBex, errmsg)
+            Call ToolboxPrefRead(AllRequired, errmsg)
         Else
             errmsg = "Can't find " & temp & " heading"
         End If
@@ -369,8 +369,8 @@ Skip_Workspace_Prefs:
         'NEW FILE STUFF
         NEWLoadHeadingData(FileNum, temp, chapter_number)
         If chapter_number > 0 Then
-            Call WorkspacePrefRead(FileModquateBex, errmsg)
-            Call WorkspaceFlowSymbolRead(FileModquateBex, errmsg)
+            Call WorkspacePrefRead(AllRequired, errmsg)
+            Call WorkspaceFlowSymbolRead(AllRequired, errmsg)
         Else
             errmsg = "Can't find " & temp & " heading"
         End If
@@ -390,7 +390,7 @@ Skip_Workspace_Prefs:
         'NEW FILE STUFF
         NEWLoadHeadingData(FileNum, temp, chapter_number)
         If chapter_number > 0 Then
-            Call ParamPrefRead(FileModquateBex, errmsg)
+            Call ParamPrefRead(AllRequired, errmsg)
         Else
             errmsg = "Can't find " & temp & " heading"
         End If
@@ -412,7 +412,7 @@ Skip_Workspace_Prefs:
         'NEW FILE STUFF
         NEWLoadHeadingData(FileNum, temp, chapter_number)
         If chapter_number > 0 Then
-            Call UnitPrefRead(FileModquateBex, errmsg, False)
+            Call UnitPrefRead(AllRequired, errmsg, False)
         Else
             errmsg = "Can't find " & temp & " heading"
         End If
@@ -434,7 +434,7 @@ Skip_Workspace_Prefs:
         'NEW FILE STUFF
         NEWLoadHeadingData(FileNum, temp, chapter_number)
         If chapter_number > 0 Then
-            Call MDPrefRead(FileModquateBex, errmsg, FileAppNum, FileVersion)
+            Call MDPrefRead(AllRequired, errmsg, FileAppNum, FileVersion)
         Else
             errmsg = "Can't find " & temp & " heading"
         End If
@@ -801,7 +801,7 @@ Skip_Workspace_Prefs:
         ' Demo Option 2 files write this heading with two spaces, so the exact text has to match
         ' the file type.
         If chapter_number > 0 Then
-            ScenarioMgr.ScenarioManagerRead(FileNum, FileAppNum, FileVersion, FileModquateBex, errmsg)
+            ScenarioMgr.ScenarioManagerRead(FileNum, FileAppNum, FileVersion, AllRequired, errmsg)
             If Not String.IsNullOrEmpty(errmsg) Then
                 DispErrMsg(errmsg, appNumbers.appNumberCurrent, 0, BuildNumber)
                 GoTo HandleError1
