@@ -218,7 +218,7 @@ Partial Module ModelData_Mod
 
     Private Function GetScenarioColorToUse(ByRef ShowScenarioPath As String, ByRef WorkspaceScenarioLevel As Integer) As System.Drawing.Color
         '
-        Dim NumSepInPath As Integer, ScenarioDiffLevel As Integer, ColorWhequateBex As Integer
+        Dim NumSepInPath As Integer, ScenarioDiffLevel As Integer, ColorIndex As Integer
 
         'dont bother to check for colors, there are no colors
         If MDPref.NumScenarioColors = 0 Then
@@ -250,16 +250,16 @@ Partial Module ModelData_Mod
 
         ElseIf (ScenarioDiffLevel <= (MDPref.NumScenarioColors - 1)) Then
             'use the color that is up the color wheel the number of times specified by the ScenarioDiffLevel
-            ColorWhequateBex = MDPref.NumScenarioColors - ScenarioDiffLevel
-            GetScenarioColorToUse = (MDPref.ScenarioColors(ColorWhequateBex))
+            ColorIndex = MDPref.NumScenarioColors - ScenarioDiffLevel
+            GetScenarioColorToUse = (MDPref.ScenarioColors(ColorIndex))
             Exit Function
 
         Else
             'we are too far down the path... use the second color... the first color would be for the intended user.
             ScenarioDiffLevel = (ScenarioDiffLevel - 1) Mod (MDPref.NumScenarioColors - 1)
-            ColorWhequateBex = MDPref.NumScenarioColors - 1 - ScenarioDiffLevel
-            If ColorWhequateBex > 0 Then
-                GetScenarioColorToUse = (MDPref.ScenarioColors(ColorWhequateBex))
+            ColorIndex = MDPref.NumScenarioColors - 1 - ScenarioDiffLevel
+            If ColorIndex > 0 Then
+                GetScenarioColorToUse = (MDPref.ScenarioColors(ColorIndex))
             Else
                 GetScenarioColorToUse = (MDPref.ScenarioColors(1))
             End If
