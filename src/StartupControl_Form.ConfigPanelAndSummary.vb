@@ -228,38 +228,38 @@ Partial Class StartupControl_Form
 
     ''' <summary>
     ''' Unit changes go through CheckForOutputControlUnitChange only when the unit system or
-    ''' SIDefault differs from the saved SaveUnitSystem/SaveSIDefault. Kchangwaxpoly becomes -1 when
+    ''' SIDefault differs from the saved SaveUnitSystem/SaveSIDefault. OtherSettingsChanged becomes -1 when
     ''' any other preference on the panel also differs from what is stored.
     ''' </summary>
     Private Sub BTN_Remember_Click(sender As Object, e As EventArgs) Handles BTN_RememberPreferences.Click
         Dim SaveDefaultLanguage As languageNames
         Dim ChangOkAlready As Boolean
         If ParameterData.UnitSystem <> SaveUnitSystem Or ParameterData.SIDefault <> SaveSIDefault Then
-            Dim Kchangwaxpoly As Integer = 0
+            Dim OtherSettingsChanged As Integer = 0
             If LanguageObj.OutputLanguage <> LST_Lanquage.RENVEVIAListSelectedValue Then
-                Kchangwaxpoly = -1
+                OtherSettingsChanged = -1
             End If
             If FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line And OPT_DrawModeIsometric.Checked Then
-                Kchangwaxpoly = -1
+                OtherSettingsChanged = -1
             ElseIf FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric And OPT_DrawMode2D.Checked Then
-                Kchangwaxpoly = -1
+                OtherSettingsChanged = -1
             End If
             If CHK_ShowGrid.Checked <> WorkspacePref.ShowGrid Then
-                Kchangwaxpoly = -1
+                OtherSettingsChanged = -1
             End If
             If LST_DefaultMaterial.RENVEVIAListSelectedValue = -1 Then
-                If ParameterData.DefaultMaterial <> "(User Specified)" Then Kchangwaxpoly = -1
+                If ParameterData.DefaultMaterial <> "(User Specified)" Then OtherSettingsChanged = -1
             ElseIf ParameterData.DefaultMaterial <> LST_DefaultMaterial.RENVEVIAListSelectedNameText Then
-                Kchangwaxpoly = -1
+                OtherSettingsChanged = -1
             End If
             ' An unchecked box corresponds to NFPAmodeUnavailable when saving; any nonzero mode
             ' counts as enabled here.
             If FRM_EnableNFPA.AFTCheckBox.Checked And GeneralPref.NFPAAccessMode = NFPAmodeEnum.NFPAmodeUnavailable Then
-                Kchangwaxpoly = -1
+                OtherSettingsChanged = -1
             ElseIf FRM_EnableNFPA.AFTCheckBox.Checked = False And GeneralPref.NFPAAccessMode <> 0 Then
-                Kchangwaxpoly = -1
+                OtherSettingsChanged = -1
             End If
-            Dim DialogAnswer As Integer = CheckForOutputControlUnitChange(Kchangwaxpoly)
+            Dim DialogAnswer As Integer = CheckForOutputControlUnitChange(OtherSettingsChanged)
             ' Result codes: -2 restores the unit and parameter snapshots and then still applies
             ' the remaining preferences below. -1 leaves the handler before anything is written. 0
             ' and 1 apply the output-control change, write it to the INI and refill the pressure
