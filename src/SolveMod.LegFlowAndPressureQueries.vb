@@ -452,7 +452,7 @@ Partial Module SolveMod
         '       3/3/2016    Lock pump with specific speed
         '-------------------------------------------------------------------------------------------------------
         Dim NumCons As Integer, i As Integer
-        Dim Noblip As Boolean
+        Dim AllConstantsZero As Boolean
 
         If JctObj(JctIndex).JctType <> JunctionCommon.JctTypeKey.PumpJct Then Exit Function
         With JctObj(JctIndex).JPump
@@ -464,18 +464,18 @@ Partial Module SolveMod
             If .PumpType = 0 Then
                 If .PumpConfig(.CurrentConfig).CurveFitType = 1 Then
                     'Test to see if the pump curve is coded correctly
-                    Noblip = True
+                    AllConstantsZero = True
                     With .PumpConfig(.CurrentConfig)
                         For i = 0 To 4
                             ' Curve fit constants that are all zero mean no usable curve, so 0 is
                             ' returned instead of searching for a root.
                             If .CurveFitConstant(i) <> 0.0# Then
-                                Noblip = False
+                                AllConstantsZero = False
                                 Exit For
                             End If
                         Next i
                     End With
-                    If Noblip Then
+                    If AllConstantsZero Then
                         MaxPumpMDot = 0.0#
                         Exit Function
                     Else
