@@ -790,7 +790,7 @@ Class PCFObjects
         Dim centerpointlist As SortedDictionary(Of PCFPoint, PCFObject)
         Dim EndJunction As Boolean
         Dim StartJunction As Boolean
-        Dim Ponechain As Boolean
+        Dim EndSideDone As Boolean
         Dim O As PCFObject = Nothing
         Dim TempRENVEVIA As String
         Dim RENVEVIA As String
@@ -834,7 +834,7 @@ Class PCFObjects
 
             EndJunction = False
             StartJunction = False
-            Ponechain = False
+            EndSideDone = False
             TempRENVEVIA = ""
             Pipecount = 1
             RENVEVIA = ""
@@ -854,18 +854,18 @@ Class PCFObjects
 
             Do Until EndJunction
                 StartJunction = False
-                Ponechain = False
+                EndSideDone = False
 
-                ' The inner loop ends only when both flags are set: Ponechain means the end side
+                ' The inner loop ends only when both flags are set: EndSideDone means the end side
                 ' is finished, StartJunction means the start side is.
-                Do Until StartJunction And Ponechain
+                Do Until StartJunction And EndSideDone
                     Try
-                        ' Once Ponechain is set, the end side is not tried again and the search
+                        ' Once EndSideDone is set, the end side is not tried again and the search
                         ' moves to the start point.
-                        If centerpointlist.ContainsKey(O.PCFPointEnd) Or Ponechain Then
+                        If centerpointlist.ContainsKey(O.PCFPointEnd) Or EndSideDone Then
                             'It's a junction, searching for route...
                             TransferDebug.DebugWriteline("  Pipe " & O.PCFAFT & " End Point Falls on a Junction")
-                            Ponechain = True
+                            EndSideDone = True
 
                             If centerpointlist.ContainsKey(O.PCFPointStart) Or StartJunction Then
                                 StartJunction = True
@@ -958,14 +958,14 @@ Class PCFObjects
                                     End If
                                     TransferDebug.DebugWriteline("  Removing Pipe " & TempPipeList(index).PCFAFT)
                                     TempPipeList.RemoveAt(index)
-                                    Ponechain = False
+                                    EndSideDone = False
                                     Exit For
 
                                 Else
                                     ' The flag follows the same raise-then-clear pattern as on the
                                     ' start side.
                                     If index = TempPipeList.Count - 1 Then
-                                        Ponechain = True
+                                        EndSideDone = True
                                         TransferDebug.DebugWriteline("  Pipe " & O.PCFAFT & " End Point has no intersections ")
                                     End If
                                 End If
@@ -975,7 +975,7 @@ Class PCFObjects
                         ' so the chain is stored below.
                         If TempPipeList.Count = 0 Then
                             StartJunction = True
-                            Ponechain = True
+                            EndSideDone = True
                         End If
                     Catch ex As Exception
                         Dim dummy As Object
@@ -1079,7 +1079,7 @@ Class PCFObjects
 
         Dim EndJunction As Boolean = False
         Dim StartJunction As Boolean = False
-        Dim Ponechain As Boolean = False
+        Dim EndSideDone As Boolean = False
         Dim O As PCFObject = Nothing
 
         If TempPipeList.Count > 0 Then 'initialize
@@ -1089,13 +1089,13 @@ Class PCFObjects
 
         Do Until EndJunction
             StartJunction = False
-            Ponechain = False
+            EndSideDone = False
 
 
-            Do Until StartJunction And Ponechain
-                If centerpointlist.ContainsKey(O.PCFPointEnd) Or Ponechain Then
+            Do Until StartJunction And EndSideDone
+                If centerpointlist.ContainsKey(O.PCFPointEnd) Or EndSideDone Then
                     'It's a junction, searching for route...
-                    Ponechain = True
+                    EndSideDone = True
                     If centerpointlist.ContainsKey(O.PCFPointStart) Or StartJunction Then
                         StartJunction = True
                     Else
@@ -1125,22 +1125,22 @@ Class PCFObjects
                         If TempPipeList(index).PCFPointStart.CompareTo(O.PCFPointEnd) = 0 Then
                             O.PCFPoints.Add(TempPipeList(index).PCFPointEnd)
                             TempPipeList.RemoveAt(index)
-                            Ponechain = False
+                            EndSideDone = False
                             Exit For
                         ElseIf TempPipeList(index).PCFPointEnd.CompareTo(O.PCFPointEnd) = 0 Then
                             O.PCFPoints.Add(TempPipeList(index).PCFPointStart)
                             TempPipeList.RemoveAt(index)
-                            Ponechain = False
+                            EndSideDone = False
                             Exit For
                         Else
-                            Ponechain = True
+                            EndSideDone = True
                         End If
                     Next
 
                 End If
                 If TempPipeList.Count = 0 Then
                     StartJunction = True
-                    Ponechain = True
+                    EndSideDone = True
                 End If
             Loop
 
