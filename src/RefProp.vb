@@ -2234,11 +2234,11 @@ Module RefProp
             TestStep = Math.Min(TestStep, 50)
             Dim H_Points(3) As Double
             Dim T_Points(3) As Double
-            For Loopiee As Integer = 1 To 3
-                H_Points(Loopiee) = SetTo_Enthalpy + (Loopiee - 1) * TestStep
-                REFPROPdll(stF, stL, stI, iUnit, imass, iFlag, dblI1, H_Points(Loopiee), zm(0), dblO(0), strUnits, iUnitCode, _
+            For PointIndex As Integer = 1 To 3
+                H_Points(PointIndex) = SetTo_Enthalpy + (PointIndex - 1) * TestStep
+                REFPROPdll(stF, stL, stI, iUnit, imass, iFlag, dblI1, H_Points(PointIndex), zm(0), dblO(0), strUnits, iUnitCode, _
                            LiquidComp(0), VaporComp(0), ThirdComp(0), dblQual, Err_E, Err_SError, 10000, 255, 255, 255, 255)
-                T_Points(Loopiee) = dblO(0)
+                T_Points(PointIndex) = dblO(0)
             Next
             ' Only the last of the three flashes is checked. Only code 223 sets the failure flag.
             ' The interpolated result is still returned.
