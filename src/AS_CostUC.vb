@@ -1653,9 +1653,9 @@ Partial Friend Class AS_CostUC
     Private Sub BTN_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
 
         If IsAutomatedSizingUsedAny() Then
-            QuateBex(HelpEnum.Optimization_Control_Window).OpenHelpFile()
+            HelpLinks(HelpEnum.Optimization_Control_Window).OpenHelpFile()
         Else
-            QuateBex(HelpEnum.Cost_Settings_Window).OpenHelpFile()
+            HelpLinks(HelpEnum.Cost_Settings_Window).OpenHelpFile()
         End If
 
 

@@ -126,7 +126,7 @@ Partial Friend Class AS_EnvironmentalProperties_GasUC
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.System_Properties).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.System_Properties).OpenHelpFile()
     End Sub
 
 

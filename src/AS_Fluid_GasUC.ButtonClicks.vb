@@ -271,7 +271,7 @@ Partial Friend Class AS_Fluid_GasUC
     End Sub
 	
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.System_Properties).OpenHelpFile()
+        HelpLinks(HelpEnum.System_Properties).OpenHelpFile()
     End Sub
 	
     Private Sub BTN_LoadFromFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_LoadFromFile.Click

@@ -125,7 +125,7 @@ Partial Friend Class AS_SolutionMethodUC
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Solution_Control).OpenHelpFile()
+        HelpLinks(HelpEnum.Solution_Control).OpenHelpFile()
 
     End Sub
 

@@ -80,7 +80,7 @@ Friend Class AS_TransientDurationUC_Fathom
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Transient_Control_Window).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Transient_Control_Window).OpenHelpFile()
     End Sub
 
     Friend Sub TransferData()

@@ -216,7 +216,7 @@ Friend Class AnnotationMgr_Form
         End Try
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        Call QuateBex(HelpEnum.Annotations).OpenHelpFile
+        Call HelpLinks(HelpEnum.Annotations).OpenHelpFile
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

@@ -356,7 +356,7 @@ Public Class AnnotationPropertyEditor_Form
     End Function
 
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Annotations).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Annotations).OpenHelpFile()
     End Sub
 
     Private Sub mDefaultSet_Click(sender As Object, e As EventArgs) Handles mDefaultSet.Click

@@ -555,7 +555,7 @@ Friend Class Annotation_Form
 	End Sub
 	
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Annotations).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Annotations).OpenHelpFile()
 	End Sub
 	
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

@@ -24,7 +24,7 @@ Partial Class AreaChange_Form
         ' "What is this?" opens help and then reloads the list. LoadFlag is held true during the
         ' reload so selection changes it raises return early without loading data.
         If Not LoadFlag And CMB_CustomList.Text = "What is this?" Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
             Junction_Mod.LoadCustomData(CMB_CustomList, 5)
             LoadFlag = False

@@ -566,7 +566,7 @@ cleanup:
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Area_Change_Specifications_Window).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Area_Change_Specifications_Window).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click

@@ -240,6 +240,6 @@ Partial Friend Class AreaChange_Form
     End Sub
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        HelpSource.QuateBex(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 End Class

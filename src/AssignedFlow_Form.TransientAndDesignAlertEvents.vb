@@ -411,7 +411,7 @@ Partial Friend Class AssignedFlow_Form
 #End Region 'Event Undefined Operations
 
 	Private Sub LBL_LayersInfoHelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-		QuateBex(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+		HelpLinks(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
 	End Sub
 
 End Class

@@ -230,7 +230,7 @@ Partial Friend Class AssignedFlow_Form
 
     Private Sub BTN_Help_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_Help.Click
         '
-        QuateBex(HelpEnum.Assigned_Flow_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Assigned_Flow_Specifications_Window).OpenHelpFile()
         '
     End Sub
 
@@ -368,7 +368,7 @@ Partial Friend Class AssignedFlow_Form
         '   custom junctions.
         '
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-            QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
             LoadCustomData(Me.CMB_CustomList, SpecificJctTypeEnum.Transient_Flow_Jct)
             LoadFlag = False

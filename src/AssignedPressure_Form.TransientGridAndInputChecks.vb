@@ -219,7 +219,7 @@ jump:
     End Sub
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        HelpSource.QuateBex(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
     Private Sub ValidateControlInputs() Handles TXT_JctNumber.TextChanged, TXT_Elevation.TextChanged, TXT_Temperature.TextChanged,

@@ -270,7 +270,7 @@ Partial Friend Class AssignedPressure_Form
 
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Assigned_Pressure_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Assigned_Pressure_Specifications_Window).OpenHelpFile()
     End Sub
 
 
@@ -408,7 +408,7 @@ Partial Friend Class AssignedPressure_Form
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
             ' "What is this?" is not a component: help opens and the list is reloaded with
             ' LoadFlag set, so the reload skips this handler's load branch.
-            QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
             LoadCustomData(CMB_CustomList, FieldRefEnum.JctRef)
             LoadFlag = False

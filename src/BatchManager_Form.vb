@@ -133,7 +133,7 @@ Friend Class BatchManager_Form
     '----------------------------------------------------------------------------------------------------
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
         '----------------------------------------------------------------------------------------------------
-        HelpSource.QuateBex(HelpSource.HelpEnum.Running_Models_in_Batch_Mode).OpenHelpFile()    '02/16/2010
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Running_Models_in_Batch_Mode).OpenHelpFile()    '02/16/2010
     End Sub
 
     '--------------------------------------------------------------------------------------------------------------

@@ -122,7 +122,7 @@ Partial Friend Class Bend_Form
         Form.Dispose()
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Bend_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Bend_Specifications_Window).OpenHelpFile()
     End Sub
     Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
         Dim CurrentJx As Integer
@@ -311,7 +311,7 @@ Partial Friend Class Bend_Form
 
         Dim CustomIndex As Integer
         If LoadFlag = False And (CMB_CustomList.Text = "What is this?") Then
-            QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 
             ' The list is reloaded with LoadFlag set, so repopulating it does not re-enter this
             ' handler.

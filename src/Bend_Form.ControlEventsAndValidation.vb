@@ -249,10 +249,10 @@ Partial Friend Class Bend_Form
 
     End Sub
     Private Sub BTN_3KInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_3KInfo.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Bend_3_K).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Bend_3_K).OpenHelpFile()
     End Sub
     Private Sub BTN_BTN_EquivalentLengthInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_EquivalentLengthInfo.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Bend_EquivLen).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Bend_EquivLen).OpenHelpFile()
     End Sub
     Private Sub TXT_Loss_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Loss.TextChanged
         ''Equivalent Length Option - We Need to load TXT_Loss2
@@ -328,7 +328,7 @@ Partial Friend Class Bend_Form
         End With
     End Sub
     Private Sub LBL_LayersInfoHelp_LinkClicked(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        HelpSource.QuateBex(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
     Private Sub CMB_EquivLengthUnits_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_EquivLengthUnits.SelectedIndexChanged
         LBL_EquivLengthModified_Units.Text = CMB_EquivLengthUnits.Text

@@ -630,7 +630,7 @@ Partial Friend Class Branch_Form
 	End Sub
 
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-		QuateBex(HelpSource.HelpEnum.Branch_Specifications_Window).OpenHelpFile()
+		HelpLinks(HelpSource.HelpEnum.Branch_Specifications_Window).OpenHelpFile()
 	End Sub
 
 #End Region

@@ -109,7 +109,7 @@ Partial Friend Class Branch_Form
         ' The help entry reloads the list with LoadFlag set, so the SelectedIndexChanged
         ' raised by the reload is ignored instead of being treated as a library pick.
         If Not LoadFlag And CMB_CustomList.Text = "What is this?" Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 
             LoadFlag = True
 

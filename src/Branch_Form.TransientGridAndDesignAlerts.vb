@@ -410,7 +410,7 @@ Partial Friend Class Branch_Form
     End Sub
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        HelpSource.QuateBex(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
     Private Sub ValidateControlInputs(sender As Object, e As EventArgs) Handles TXT_JctNumber.TextChanged, TXT_Elevation.TextChanged, TXT_EventValue_FirstEvent.TextChanged, TXT_EventValue_SecondEvent.TextChanged, TXT_DesignFactorJct.TextChanged, TXT_InitialTemperature.TextChanged, CMB_InitialTemperatureUnits.SelectedIndexChanged, CMB_InitialPressureUnits.SelectedIndexChanged, TXT_InitialPressure.TextChanged, TXT_Flow.TextChanged, TXT_BoundaryTemperature.TextChanged, CMB_BoundaryTemperatureUnits.SelectedIndexChanged

@@ -85,7 +85,7 @@ Partial Class CheckValve_Form
 #End Region 'Specwin - Dataset scrolling
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        QuateBex(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpLinks(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
     ''' <summary>

@@ -627,7 +627,7 @@ Partial Friend Class CheckValve_Form
 	
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 		
-		HelpSource.QuateBex(HelpSource.HelpEnum.Check_Valve_Specifications_Window).OpenHelpFile()
+		HelpSource.HelpLinks(HelpSource.HelpEnum.Check_Valve_Specifications_Window).OpenHelpFile()
 		
 		With BTN_OK
 			' Focus returns to OK after help opens, when OK can take it.
@@ -781,7 +781,7 @@ Partial Friend Class CheckValve_Form
 		
 		'*** Check For Opening The Help Window ***
 		If Not LoadFlag And CMB_CustomList.Text = "What is this?" Then
-			HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+			HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 			LoadFlag = True
 			Call LoadCustomData(CMB_CustomList, FormTypeEnum.eForm_CheckValve)
 			LoadFlag = False

@@ -365,11 +365,11 @@ Partial Friend Class CheckValve_Form
     End Sub
 
     Private Sub BTN_Help_SwingCheckInertia_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help_SwingCheckInertia.Click
-        QuateBex(HelpEnum.Estimating_Swing_Check_Valve_Inertia).OpenHelpFile()
+        HelpLinks(HelpEnum.Estimating_Swing_Check_Valve_Inertia).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Help_SubmergedWeight_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help_SubmergedWeight.Click
-        QuateBex(HelpEnum.Estimating_Swing_Check_Valve_Submerged_Weight).OpenHelpFile()
+        HelpLinks(HelpEnum.Estimating_Swing_Check_Valve_Submerged_Weight).OpenHelpFile()
     End Sub
 
     Private Sub BTN_CVGuide_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_CVGuide.Click

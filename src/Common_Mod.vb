@@ -1019,7 +1019,7 @@ RoutineError:
         Dim Result As DialogResult
         Dim ShowMessageForm As Form = SwitchIncomingObjectToForm(Sender)
         ' The lambda captures HelpEnum, so the handler opens the topic for this message only.
-        Dim HelpHandler As HelpEventHandler = Sub() HelpSource.QuateBex(HelpEnum).OpenHelpFile()
+        Dim HelpHandler As HelpEventHandler = Sub() HelpSource.HelpLinks(HelpEnum).OpenHelpFile()
 
         If Not BatchMode Then   ' normal mode
             If String.IsNullOrEmpty(TitleText) Then

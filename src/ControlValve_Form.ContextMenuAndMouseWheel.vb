@@ -248,7 +248,7 @@ Partial Class ControlValve_Form
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
         ' This opens the help topic for layer settings.
-        HelpSource.QuateBex(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
 End Class

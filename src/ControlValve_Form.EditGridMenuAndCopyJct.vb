@@ -185,7 +185,7 @@ Partial Friend Class ControlValve_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Control_Valve_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Control_Valve_Specifications_Window).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
@@ -309,7 +309,7 @@ Partial Friend Class ControlValve_Form
 
         'Get help for this custom list
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-            QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
             Junction_Mod.LoadCustomData(CMB_CustomList, 9)
             LoadFlag = False

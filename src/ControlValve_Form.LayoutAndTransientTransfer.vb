@@ -463,7 +463,7 @@ Partial Friend Class ControlValve_Form
 
 
 	Private Sub BTN_AlwaysControlInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_AlwaysControlInfo.Click
-		QuateBex(HelpSource.HelpEnum.Control_Valve_Failure_Action_if_Setpoint_Not_Achievable).OpenHelpFile()
+		HelpLinks(HelpSource.HelpEnum.Control_Valve_Failure_Action_if_Setpoint_Not_Achievable).OpenHelpFile()
 	End Sub
 
 	Private Sub BTN_IDInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)

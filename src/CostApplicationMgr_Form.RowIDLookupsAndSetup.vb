@@ -589,7 +589,7 @@ Partial Friend Class CostApplicationMgr_Form
 	End Sub
 
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-		Call QuateBex(HelpEnum.Cost_Application_Manager).OpenHelpFile()
+		Call HelpLinks(HelpEnum.Cost_Application_Manager).OpenHelpFile()
 	End Sub
 
 	Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

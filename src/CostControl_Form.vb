@@ -1932,9 +1932,9 @@ Friend Class CostControl_Form
     ''' </summary>
     Private Sub BTN_Help_Click(sender As Object, e As EventArgs) Handles BTN_Help.Click
         If IsAutomatedSizingUsedAny() Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Optimization_Control_Window).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Optimization_Control_Window).OpenHelpFile()
         Else
-            HelpSource.QuateBex(HelpSource.HelpEnum.Cost_Settings_Window).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Cost_Settings_Window).OpenHelpFile()
         End If
 
     End Sub

@@ -717,9 +717,9 @@ Friend Class CostSummary_Form
     ''' </summary>
     Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Help.Click
         If IsAutomatedSizingUsedAny() Then
-            QuateBex(HelpEnum.Optimization_Summary_Window).OpenHelpFile()
+            HelpLinks(HelpEnum.Optimization_Summary_Window).OpenHelpFile()
         Else
-            QuateBex(HelpEnum.Cost_Summary_Window).OpenHelpFile()
+            HelpLinks(HelpEnum.Cost_Summary_Window).OpenHelpFile()
         End If
     End Sub
 

@@ -828,7 +828,7 @@ Partial Friend Class CreateCandidateSet_Form
     End Sub
 	'------------------------------------------------------------------------------------------------------------------------------------------
 	Private Sub BTN_Help_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
-		HelpSource.QuateBex(HelpSource.HelpEnum.Candidate_Set_Panel).OpenHelpFile()
+		HelpSource.HelpLinks(HelpSource.HelpEnum.Candidate_Set_Panel).OpenHelpFile()
 	End Sub
 	'------------------------------------------------------------------------------------------------------------------------------------------
 	Private Sub LST_PipeDataSet_DblClick() Handles LST_PipeDataSet.DoubleClick

@@ -263,7 +263,7 @@ Friend Class CreateMixture_Form
         End If
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Creating_Mixtures).OpenHelpFile()
+        HelpLinks(HelpEnum.Creating_Mixtures).OpenHelpFile()
     End Sub
     Private Sub BTN_Ratio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Ratio.Click
         Dim NewRatio As Single

@@ -149,7 +149,7 @@ Partial Friend Class CurveFit_Form
     Private Sub BTN_Help_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_Help.Click
 
         ' This uses whatever context ChangeHelpLink last set.
-        HelpSource.QuateBex(HelpContextID).OpenHelpFile()
+        HelpSource.HelpLinks(HelpContextID).OpenHelpFile()
 
     End Sub
 

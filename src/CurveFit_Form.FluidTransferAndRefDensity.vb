@@ -297,11 +297,11 @@ Partial Friend Class CurveFit_Form
     Private Sub BTN_RefDesnityInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_RefDesnityInfo.Click
         'OPEN HELP FILE - SPECIFIC FOR COMPRESSION RATIO, PUMPS AND OTHERS.
         If GRD_Data.TextMatrix(1, 2) = "Compression Ratio" Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Reference_Inlet_Conditions).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Reference_Inlet_Conditions).OpenHelpFile()
         ElseIf PumpCompType = pumpcomptypeEnum.pumpcomptypeCompressorMap Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Compressor_Map_Reference_Inlet_Conditions).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Compressor_Map_Reference_Inlet_Conditions).OpenHelpFile()
         Else
-            HelpSource.QuateBex(HelpSource.HelpEnum.Reference_Density).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Reference_Density).OpenHelpFile()
         End If
     End Sub
     Private Sub GRD_Data_BeforeMouseDown(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.BeforeMouseDownEventArgs) Handles GRD_Data.BeforeMouseDown

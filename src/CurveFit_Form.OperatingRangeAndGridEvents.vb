@@ -279,7 +279,7 @@ Partial Friend Class CurveFit_Form
                         System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information, Me, HelpEnum.Rheological_Data_Type,
                         System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing, 0)
         Else
-            QuateBex(HelpEnum.Rheological_Data_Type).OpenHelpFile()
+            HelpLinks(HelpEnum.Rheological_Data_Type).OpenHelpFile()
         End If
 
     End Sub

@@ -123,7 +123,7 @@ Friend Class CustomUnit_Form
 	
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 		
-		QuateBex(HelpEnum.Customize_Units).OpenHelpFile()
+		HelpLinks(HelpEnum.Customize_Units).OpenHelpFile()
 
 	End Sub
 	

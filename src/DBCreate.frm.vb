@@ -592,7 +592,7 @@ Partial Friend Class DBCreate_Cost_Form
 
 	'UPGRADE_WARNING: Event BTN_Help.Click may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-		Call HelpSource.QuateBex(HelpSource.HelpEnum.Cost_Database_Window).OpenHelpFile()
+		Call HelpSource.HelpLinks(HelpSource.HelpEnum.Cost_Database_Window).OpenHelpFile()
 	End Sub
 
 	'UPGRADE_WARNING: Event BTN_JctEngData.Click may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'

@@ -794,7 +794,7 @@ Partial Friend Class DBCreate_EnergyCost_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Energy_Cost_Database).OpenHelpFile()
+        HelpLinks(HelpEnum.Energy_Cost_Database).OpenHelpFile()
     End Sub
 
     Private Sub BTN_New_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_New.Click

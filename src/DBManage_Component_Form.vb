@@ -370,7 +370,7 @@ Partial Class DBManage_Component_Form
 	End Sub
 	
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) 
-		QuateBex(HelpEnum.Editing_the_Component_Database).OpenHelpFile()
+		HelpLinks(HelpEnum.Editing_the_Component_Database).OpenHelpFile()
 	End Sub
 	
 	Private Sub CMB_DataBase_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_DataBase.SelectedIndexChanged

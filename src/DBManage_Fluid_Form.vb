@@ -916,7 +916,7 @@ Partial Friend Class DBManage_Fluid_Form
         End With
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Fluid_Properties_to_the_Fluid_Database).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Fluid_Properties_to_the_Fluid_Database).OpenHelpFile()
     End Sub
     ''' <summary>
     ''' Checking or unchecking changes which fluids are listed, so the list is rebuilt and the graph

@@ -342,7 +342,7 @@ Friend Class DBManage_Insulation_Form
 
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Pipe_Insulations_to_the_Insulation_Database).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Pipe_Insulations_to_the_Insulation_Database).OpenHelpFile()
     End Sub
 
     Private Sub InsulationEditListForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown

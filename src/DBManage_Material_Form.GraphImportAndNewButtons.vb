@@ -121,7 +121,7 @@ Partial Friend Class DBManage_Material_Form
 
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        QuateBex(HelpEnum.Adding_Custom_Pipe_Materials_to_the_Material_Database).OpenHelpFile()
+        HelpLinks(HelpEnum.Adding_Custom_Pipe_Materials_to_the_Material_Database).OpenHelpFile()
     End Sub
 
     Private Sub BTN_ImportFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ImportFile.Click

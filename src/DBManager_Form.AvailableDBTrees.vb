@@ -667,7 +667,7 @@ Partial Friend Class DBManager_Form
 	End Sub
 
 	Private Sub BTN_Help_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
-		QuateBex(HelpEnum.Database_Manager).OpenHelpFile()
+		HelpLinks(HelpEnum.Database_Manager).OpenHelpFile()
 	End Sub
 
 	''' <summary>

@@ -90,7 +90,7 @@ Friend Class DBSelect_Form
 	End Sub
 
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-		QuateBex(HelpEnum.Database_Manager).OpenHelpFile()
+		HelpLinks(HelpEnum.Database_Manager).OpenHelpFile()
 	End Sub
 
 	Private Sub BTN_Select_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Select.Click

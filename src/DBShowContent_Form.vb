@@ -65,7 +65,7 @@ Friend Class DBShowContent_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        Call QuateBex(HelpSource.HelpEnum.Browsing_Content_of_Databases).OpenHelpFile()
+        Call HelpLinks(HelpSource.HelpEnum.Browsing_Content_of_Databases).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Print_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Print.Click

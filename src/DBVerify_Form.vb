@@ -239,7 +239,7 @@ Friend Class DBVerify_Form
         Me.Close()
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        Call QuateBex(HelpEnum.Database_Verification_Window).OpenHelpFile()
+        Call HelpLinks(HelpEnum.Database_Verification_Window).OpenHelpFile()
     End Sub
     ''' <summary>
     ''' The first pass groups Update and Add rows by custom name, so each library entry is looked

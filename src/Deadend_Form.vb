@@ -423,7 +423,7 @@ Friend Class Deadend_Form
         CheckNotesOnTab(Me.TAB_Notes, Me.TXT_Notes.Text)
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Dead_End_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Dead_End_Specifications_Window).OpenHelpFile()
     End Sub
     Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
         'Input a jump index from another specification window
@@ -825,7 +825,7 @@ Friend Class Deadend_Form
         ' The "What is this?" entry only opens help. The list is reloaded under LoadFlag so the
         ' reload does not re-enter this handler.
         If Not Me.LoadFlag And CMB_CustomList.Text = "What is this?" Then
-            QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             Me.LoadFlag = True
             Call LoadCustomData(Me.CMB_CustomList, 11)
             Me.LoadFlag = False
@@ -1215,7 +1215,7 @@ Friend Class Deadend_Form
     End Sub
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        QuateBex(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpLinks(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
     Private Sub ValidateControlInputs() Handles TXT_JctNumber.TextChanged, TXT_Elevation.TextChanged, TXT_InitialPressure.TextChanged, CMB_InitialPressureUnits.SelectedIndexChanged, CMB_InitialTemperatureUnits.SelectedIndexChanged, TXT_InitialTemperature.TextChanged

@@ -312,7 +312,7 @@ Partial Friend Class DesignAlertMgr_Form
     End Function
 
     Private Sub BTN_Help_Click(sender As System.Object, e As System.EventArgs) Handles BTN_Help.Click
-        Call HelpSource.QuateBex(HelpSource.HelpEnum.Design_Alerts).OpenHelpFile()
+        Call HelpSource.HelpLinks(HelpSource.HelpEnum.Design_Alerts).OpenHelpFile()
     End Sub
 
     Private Sub SetMovementButtonStates()

@@ -557,7 +557,7 @@ PROC_ERR:
     End Sub
 
     Private Sub OnFileOPen_HelpClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        HelpSource.QuateBex(HelpSource.HelpEnum.Open_Menu).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Open_Menu).OpenHelpFile()
     End Sub
 
 
@@ -589,26 +589,26 @@ PROC_ERR:
         'NOTE: The "_Metric" part of these pgs is used in this subroutine
         Select Case UnitsType
             Case unitsystemEnum.unitsystemEnglish
-                HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview).OpenHelpFile()
+                HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview).OpenHelpFile()
             Case unitsystemEnum.unitsystemSI
                 'Update Help Name Space for Examples context
                 Dim DLLVer As String = ""
                 ' The metric URL on the shared help entry is rewritten on each call. When the app
                 ' number matches none of these, the entry keeps its current URL.
                 If GetAppNumber(DLLVer) = appNumbers.appNumberFathom Then
-                    HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/fathom14metric/Examples/Overview.html"
+                    HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/fathom14metric/Examples/Overview.html"
                 Else
                     DLLVer = ""
                     If GetAppNumber(DLLVer) = appNumbers.appNumberArrow Then
-                        HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/arrow11metric/Examples/Overview.html"
+                        HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/arrow11metric/Examples/Overview.html"
                     Else
                         DLLVer = ""
                         If GetAppNumber(DLLVer) = appNumbers.appNumberImpulse Then
-                            HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/impulse11metric/Examples/Overview.html"
+                            HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/impulse11metric/Examples/Overview.html"
                         Else
                             DLLVer = ""
                             If GetAppNumber(DLLVer) = appNumbers.appNumberXStream Then
-                                HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/xstream4metric/Examples/Overview.html"
+                                HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/xstream4metric/Examples/Overview.html"
                             End If
                         End If
                     End If
@@ -616,7 +616,7 @@ PROC_ERR:
                 End If
 
                 'open the examples help using the internet
-                HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).OpenHelpFile()
+                HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).OpenHelpFile()
 
         End Select
 

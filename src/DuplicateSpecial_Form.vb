@@ -68,9 +68,9 @@ Friend Class DuplicateSpecial_Form
     Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Help.Click
         ' 2/11/02: conditional help for incrementing
         If mvarFormUsage = formusageEnum.FormUsageDupSpecial Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Duplicate_Special).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Duplicate_Special).OpenHelpFile()
         Else
-            HelpSource.QuateBex(HelpSource.HelpEnum.Renumbering_the_Workspace_Objects).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Renumbering_the_Workspace_Objects).OpenHelpFile()
         End If
 
 

@@ -116,7 +116,7 @@ Partial Friend Class ExcelExportManager_Form
     End Sub
 
     Private Sub BTN_Help_Click(sender As Object, e As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Excel_Export_Manager).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Excel_Export_Manager).OpenHelpFile()
     End Sub
 
     Private Sub BTN_SameAsParent_Click(sender As System.Object, e As System.EventArgs) Handles BTN_SameAsParent.Click

@@ -221,7 +221,7 @@ Friend Class FindWkspcObjects_Form
 	
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 		
-        QuateBex(HelpEnum.Workspace_Find).OpenHelpFile()
+        HelpLinks(HelpEnum.Workspace_Find).OpenHelpFile()
 	End Sub
 	
 	Private Sub CMB_JunctionTypes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_JunctionTypes.SelectedIndexChanged

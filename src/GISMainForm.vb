@@ -641,7 +641,7 @@ Partial Friend Class GISMainForm
     End Sub
 
     Private Sub btn_Help_Click(sender As Object, e As EventArgs) Handles btn_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.GIS_Import).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.GIS_Import).OpenHelpFile()
     End Sub
 
     ''' <summary>

@@ -445,7 +445,7 @@ Partial Friend Class GeneralComponent_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.General_Component_Specifications_Window).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.General_Component_Specifications_Window).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
@@ -557,7 +557,7 @@ Partial Friend Class GeneralComponent_Form
         ' The help entry opens help and then reloads the list. LoadFlag keeps that reload from
         ' re-entering this handler.
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
             LoadCustomData(CMB_CustomList, 20)
             LoadFlag = False

@@ -99,7 +99,7 @@ Friend Class General_Checklist_Form
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 		TIM_Timer.Enabled = False
 		
-		QuateBex(HelpContextID).OpenHelpFile()
+		HelpLinks(HelpContextID).OpenHelpFile()
 		
 		' Set the focus to the Next Control
 		With BTN_OK

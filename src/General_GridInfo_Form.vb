@@ -52,7 +52,7 @@ Public Class General_GridInfo_Form
     Private Sub BTN_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
         ' -1 means no topic has been set; setup for the split usage sets 169.
         If (HelpTopic > -1) Then
-            HelpSource.QuateBex.Item(CType(HelpTopic, HelpSource.HelpEnum)).OpenHelpFile()
+            HelpSource.HelpLinks.Item(CType(HelpTopic, HelpSource.HelpEnum)).OpenHelpFile()
         End If
     End Sub
 

@@ -85,10 +85,10 @@ Friend Class General_Info_Form
 
         'Open appropriate help topic
 
-        If Not HelpSource.QuateBex.Keys.Contains(HelpTopic) Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Home).OpenHelpFile()
+        If Not HelpSource.HelpLinks.Keys.Contains(HelpTopic) Then
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Home).OpenHelpFile()
         Else
-            HelpSource.QuateBex(HelpTopic).OpenHelpFile()
+            HelpSource.HelpLinks(HelpTopic).OpenHelpFile()
         End If
 
     End Sub

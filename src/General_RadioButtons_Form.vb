@@ -210,7 +210,7 @@ Friend Class General_RadioButtons_Form
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
         Me.TIM_Timer.Enabled = False
-        HelpSource.QuateBex.Item(CType(HelpContextID, HelpSource.HelpEnum)).OpenHelpFile()
+        HelpSource.HelpLinks.Item(CType(HelpContextID, HelpSource.HelpEnum)).OpenHelpFile()
         With BTN_OK
             If .Visible And .Enabled Then .Focus()
         End With

@@ -248,7 +248,7 @@ Friend Class GlobalEdit_JctCommon_Form
     End Sub
 	
 	Private Sub BTN_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
-		Call HelpSource.QuateBex(HelpSource.HelpEnum.Global_Junction_Editing).OpenHelpFile()
+		Call HelpSource.HelpLinks(HelpSource.HelpEnum.Global_Junction_Editing).OpenHelpFile()
 	End Sub
 	
 End Class

@@ -284,7 +284,7 @@ Friend Class GlobalEdit_Junction_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Global_Junction_Editing).OpenHelpFile()
+        HelpLinks(HelpEnum.Global_Junction_Editing).OpenHelpFile()
     End Sub
 
     ''' <summary>

@@ -104,7 +104,7 @@ Partial Friend Class GlobalEdit_Pipe_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Global_Pipe_Editing).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Global_Pipe_Editing).OpenHelpFile()
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

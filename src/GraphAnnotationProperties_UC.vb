@@ -247,6 +247,6 @@ Public Class GraphAnnotationProperties_UC
     End Sub
 
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.GraphAnnotation).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.GraphAnnotation).OpenHelpFile()
     End Sub
 End Class

@@ -88,7 +88,7 @@ Partial Friend Class GraphData_Form
     End If
   End Sub
   Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As EventArgs)
-    HelpSource.QuateBex(HelpSource.HelpEnum.Select_Graph_Data_Window).OpenHelpFile()
+    HelpSource.HelpLinks(HelpSource.HelpEnum.Select_Graph_Data_Window).OpenHelpFile()
   End Sub
 
   Public Sub LoadPipeTransientGraphComboBox(ByRef Combo As UnitComboBox, ByVal Index As Integer, ByVal Units As String)

@@ -382,7 +382,7 @@ Partial Friend Class GraphData_Form
         End If
     End Sub
     Private Sub BTN_PumpSystemCurveGenerationHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        HelpSource.QuateBex(HelpSource.HelpEnum.Pump_vs_System_Curve_Methods).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Pump_vs_System_Curve_Methods).OpenHelpFile()
     End Sub
 
     Private Sub BTN_SelectAllPumpSystemControlValves_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_PvSSelectAllControlValves.Click

@@ -30,7 +30,7 @@ Partial Friend Class GraphFormat_Form
 #Region "Button Code"
 
     Private Sub BTN_Help_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        HelpSource.QuateBex(HelpSource.HelpEnum.Quick_Graph_Formatting).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Quick_Graph_Formatting).OpenHelpFile()
     End Sub
 
     ''' <summary>

@@ -255,7 +255,7 @@ PROC_ERR:
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpSource.HelpEnum.Creating_and_Managing_Saved_Groups).OpenHelpFile()
+        HelpLinks(HelpSource.HelpEnum.Creating_and_Managing_Saved_Groups).OpenHelpFile()
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

@@ -41,7 +41,7 @@ Friend Class GroupSelect_Form
         Me.Close()
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        Call QuateBex(HelpSource.HelpEnum.Creating_and_Managing_Saved_Groups).OpenHelpFile()
+        Call HelpLinks(HelpSource.HelpEnum.Creating_and_Managing_Saved_Groups).OpenHelpFile()
     End Sub
     Private Sub BTN_Select_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Select.Click
         If EXE_Mode Then On Error Resume Next

@@ -464,7 +464,7 @@ Partial Friend Class HeatExchanger_Form
 
     Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Help.Click
 
-        QuateBex(HelpEnum.Heat_Exchanger_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Heat_Exchanger_Specifications_Window).OpenHelpFile()
 
     End Sub
 
@@ -633,7 +633,7 @@ Partial Friend Class HeatExchanger_Form
             'the loadflag must be set as true before calling Loadcustomdata.  Otherwise
             'you get into an infinite loop.  You will not reach the setting load flag
             'equals false line until after LoadCustomData has exited.
-            QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
             LoadCustomData(CMB_CustomList, 15)
             LoadFlag = False

@@ -578,7 +578,7 @@ Partial Friend Class HeatExchanger_Form
     End Sub
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        HelpSource.QuateBex(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
     Private Sub CheckTransientOnTab()

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Xml.Serialization
 
 Module HelpSource
-    Friend QuateBex As QuateBexClass
+    Friend HelpLinks As HelpLinksClass
 
     ''' <summary>
     ''' Members are matched to XML entry names without regard to case. Renaming a member detaches it
@@ -315,11 +315,11 @@ Module HelpSource
 
     ''' <summary>
     ''' Once constructed, this holds an item for every HelpEnum member, because both branches of
-    ''' SetUpQuateBexObject fill in any member the XML lacks. Lookups such as PDF_Downloads in
+    ''' SetUpHelpLinksObject fill in any member the XML lacks. Lookups such as PDF_Downloads in
     ''' OpenHelpFile rely on that.
     ''' </summary>
-    Friend Class QuateBexClass
-        Inherits Dictionary(Of HelpEnum, QuateBexItem)
+    Friend Class HelpLinksClass
+        Inherits Dictionary(Of HelpEnum, HelpLinkItem)
         Private _XMLHelp As XMLHelpV2
         Private _XMLLoaded As Boolean
 
@@ -332,7 +332,7 @@ Module HelpSource
         ''' body, so setup can use them even though they are declared further down.
         ''' </summary>
         Friend Sub New()
-            SetUpQuateBexObject()
+            SetUpHelpLinksObject()
         End Sub
 
         Friend XMLHelpPath As String = CommonFiles.BuildFilePath("HelpLinks" & GlobalDeclarations.AppName &
@@ -392,7 +392,7 @@ Module HelpSource
         ''' The not-loaded branch adds entries without checking for existing keys, so this expects
         ''' an empty dictionary. Calling it again on the same object throws there.
         ''' </summary>
-        Friend Sub SetUpQuateBexObject()
+        Friend Sub SetUpHelpLinksObject()
 
             Dim DebugFilePath As String = System.Windows.Forms.Application.StartupPath & "\" & _DebugFile
             ' The log at the startup folder is deleted first, so it only holds messages from this
@@ -436,7 +436,7 @@ Module HelpSource
                     ' TryParse also accepts numeric text, so a name like "5" maps to the member
                     ' with that value.
                     If [Enum].TryParse(xE.Name, True, EnumOfXML) = True Then
-                        Dim newItem As New QuateBexItem(Me, EnumOfXML)
+                        Dim newItem As New HelpLinkItem(Me, EnumOfXML)
                         newItem.URL = xE.URL
                         ' An empty URL in the XML falls back to the home URL, so an item's URL is
                         ' never empty.
@@ -462,7 +462,7 @@ Module HelpSource
                     ' Topics added here have no PDFLink, so offline help opens their PDF at its
                     ' start rather than at a bookmark.
                     If Not Me.ContainsKey(x) Then
-                        Dim newItem As New QuateBexItem(Me, x)
+                        Dim newItem As New HelpLinkItem(Me, x)
                         newItem.URL = HomeHelpURL
                         Me.Add(x, newItem)
                         WriteToHelpLog($"The XML file did not have an entry for ({x})")
@@ -473,9 +473,9 @@ Module HelpSource
                 'The XML was not loaded, so every entry gets the default values. None and NoHelp
                 ' share one value, so each value is taken once.
                 For Each x As HelpEnum In [Enum].GetValues(GetType(HelpEnum)).Cast(Of HelpEnum).Distinct()
-                    ' These items keep the fallback URL set by the QuateBexItem constructor. Both
+                    ' These items keep the fallback URL set by the HelpLinkItem constructor. Both
                     ' PDF paths stay Nothing.
-                    Dim newItem As New QuateBexItem(Me, x)
+                    Dim newItem As New HelpLinkItem(Me, x)
                     Me.Add(x, newItem)
                 Next
             End If
@@ -488,16 +488,16 @@ Module HelpSource
 
     End Class
 
-    Friend Class QuateBexItem
-        Private _QuateBex As QuateBexClass
+    Friend Class HelpLinkItem
+        Private _HelpLinks As HelpLinksClass
         Private _Enum As HelpEnum
 
-        Friend Sub New(QuateBexParentClass As QuateBexClass, AssociatedEnum As HelpEnum)
-            _QuateBex = QuateBexParentClass
+        Friend Sub New(HelpLinksParentClass As HelpLinksClass, AssociatedEnum As HelpEnum)
+            _HelpLinks = HelpLinksParentClass
             _Enum = AssociatedEnum
             ' Every item starts with the fallback URL, so it always has something to open online
             ' even before the XML is applied.
-            URL = _QuateBex.HardcodedFallbackURL
+            URL = _HelpLinks.HardcodedFallbackURL
         End Sub
 
         Friend PDFLink As String
@@ -505,16 +505,16 @@ Module HelpSource
 
         Friend Sub OpenHelpFile()
 
-            If _QuateBex.OfflineMode = True Then
+            If _HelpLinks.OfflineMode = True Then
                 Dim PDFPath As String = ""
                 'Check to see if language is English or metric. The PDFLinks differ slightly because metric does not have
                 'a "What's New in this version section"
 
-                If CommonFiles.FileExists(_QuateBex.PDFHelpPathEnglish) And PDFLink IsNot _QuateBex(HelpEnum.Examples_Overview_Metric).PDFLink Then
+                If CommonFiles.FileExists(_HelpLinks.PDFHelpPathEnglish) And PDFLink IsNot _HelpLinks(HelpEnum.Examples_Overview_Metric).PDFLink Then
 
-                    PDFPath = _QuateBex.PDFHelpPathEnglish
+                    PDFPath = _HelpLinks.PDFHelpPathEnglish
                 Else
-                    PDFPath = _QuateBex.PDFHelpPathMetric
+                    PDFPath = _HelpLinks.PDFHelpPathMetric
 
                 End If
 
@@ -523,7 +523,7 @@ Module HelpSource
                 ' the log.
                 If Not File.Exists(PDFPath) Then
                     Common_Mod.ShowMessage(
-                        $"The offline help file PDF does not exist in ({_QuateBex.PDFHelpPathEnglish}) or ({_QuateBex.PDFHelpPathMetric}). Please go to ({_QuateBex(HelpEnum.PDF_Downloads).URL}) for instructions and download links.",
+                        $"The offline help file PDF does not exist in ({_HelpLinks.PDFHelpPathEnglish}) or ({_HelpLinks.PDFHelpPathMetric}). Please go to ({_HelpLinks(HelpEnum.PDF_Downloads).URL}) for instructions and download links.",
                         MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, CType(-1, HelpEnum),
                         MessageBoxDefaultButton.Button1, Nothing, CType(0, MessageBoxOptions))
                 End If
@@ -558,14 +558,14 @@ Module HelpSource
 
                     Catch ex As Exception
                         Try
-                            _QuateBex.WriteToHelpLog(
+                            _HelpLinks.WriteToHelpLog(
                                 $"Launching acrobat to the named destination ({PDFLink}) for the enum ({_Enum.ToString}) failed.",
                                 ex)
                             ' This fallback loses the named destination but still shows the
                             ' manual. Its failure is logged and not rethrown.
                             System.Diagnostics.Process.Start(PDFPath)
                         Catch ex2 As Exception
-                            _QuateBex.WriteToHelpLog("Backup launch of pdf failed.", ex2)
+                            _HelpLinks.WriteToHelpLog("Backup launch of pdf failed.", ex2)
                         End Try
                     End Try
                 Else
@@ -574,7 +574,7 @@ Module HelpSource
                         ' logged.
                         System.Diagnostics.Process.Start(PDFPath)
                     Catch ex As Exception
-                        _QuateBex.WriteToHelpLog($"Launching offline pdf failed.", ex)
+                        _HelpLinks.WriteToHelpLog($"Launching offline pdf failed.", ex)
                     End Try
                 End If
 
@@ -584,7 +584,7 @@ Module HelpSource
                     ' failures are logged, not shown to the user.
                     System.Diagnostics.Process.Start(URL)
                 Catch ex As Exception
-                    _QuateBex.WriteToHelpLog($"There was a problem launching the URL: {URL}", ex)
+                    _HelpLinks.WriteToHelpLog($"There was a problem launching the URL: {URL}", ex)
                 End Try
 
             End If

@@ -398,7 +398,7 @@ Friend Class JoinPipes_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.JoinPipesForm).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.JoinPipesForm).OpenHelpFile()
 
     End Sub
 #End Region

@@ -360,19 +360,19 @@ Public Class LibraryMgr_Form
         ' Costs has no case here, so Help does nothing in that section.
         Select Case AccordionControl.Tag.Tag
             Case LibrarySection.LibraryBrowser
-                QuateBex(HelpEnum.Database_Manager).OpenHelpFile()
+                HelpLinks(HelpEnum.Database_Manager).OpenHelpFile()
             Case LibrarySection.Junctions
-                QuateBex(HelpEnum.Editing_the_Component_Database).OpenHelpFile()
+                HelpLinks(HelpEnum.Editing_the_Component_Database).OpenHelpFile()
             Case LibrarySection.Fittings
-                QuateBex(HelpEnum.Customizing_Additional_Pipe_Losses).OpenHelpFile()
+                HelpLinks(HelpEnum.Customizing_Additional_Pipe_Losses).OpenHelpFile()
             Case LibrarySection.Fluids
-                QuateBex(HelpEnum.Adding_Custom_Fluid_Properties_to_the_Fluid_Database).OpenHelpFile()
+                HelpLinks(HelpEnum.Adding_Custom_Fluid_Properties_to_the_Fluid_Database).OpenHelpFile()
             Case LibrarySection.Insulations
-                QuateBex(HelpEnum.Adding_Custom_Pipe_Insulations_to_the_Insulation_Database).OpenHelpFile()
+                HelpLinks(HelpEnum.Adding_Custom_Pipe_Insulations_to_the_Insulation_Database).OpenHelpFile()
             Case LibrarySection.PipeMaterials
-                QuateBex(HelpEnum.Adding_Custom_Pipe_Materials_to_the_Material_Database).OpenHelpFile()
+                HelpLinks(HelpEnum.Adding_Custom_Pipe_Materials_to_the_Material_Database).OpenHelpFile()
             Case LibrarySection.Solids
-                QuateBex(HelpEnum.Solids_Databases).OpenHelpFile()
+                HelpLinks(HelpEnum.Solids_Databases).OpenHelpFile()
 
         End Select
 

@@ -141,12 +141,12 @@ Partial Friend Class MDI_Form
 
     'UPGRADE_ISSUE: Object event CMDialogOpen.HelpRequest may not fire. Click for more: 'ms-help://MS.VSCC.V90/dv_commoner/local/redirect.htm?keyword="E3E6F803-C4B9-476C-B938-BA3B7CA267B2"'
     Private Sub CMDialogOpen_HelpRequest(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMDialogOpen.HelpRequest
-        QuateBex(HelpEnum.Open_Menu).OpenHelpFile() ' Sub parametres: Optional SoughtKeyword As String = "")
+        HelpLinks(HelpEnum.Open_Menu).OpenHelpFile() ' Sub parametres: Optional SoughtKeyword As String = "")
     End Sub
 
     'UPGRADE_ISSUE: Object event CMDialogSave.HelpRequest may not fire. Click for more: 'ms-help://MS.VSCC.V90/dv_commoner/local/redirect.htm?keyword="E3E6F803-C4B9-476C-B938-BA3B7CA267B2"'
     Private Sub CMDialogSave_HelpRequest(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMDialogSave.HelpRequest
-        QuateBex(HelpEnum.Save_As).OpenHelpFile() ' Sub parametres: Optional SoughtKeyword As String = "")
+        HelpLinks(HelpEnum.Save_As).OpenHelpFile() ' Sub parametres: Optional SoughtKeyword As String = "")
     End Sub
 
     Friend Property QuitFlag() As Boolean

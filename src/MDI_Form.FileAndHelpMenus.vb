@@ -672,14 +672,14 @@ Partial Friend Class MDI_Form
 	End Sub
 
 	Friend Sub MNU_HelpContent()
-		QuateBex(HelpEnum.Home).OpenHelpFile()
+		HelpLinks(HelpEnum.Home).OpenHelpFile()
 	End Sub
 
 	Friend Sub MNU_HelpDemoChange()
 	End Sub
 
 	Public Function MNU_HelpKeyboard() As General_Info_Form
-		QuateBex(HelpEnum.Keyboard_Shortcuts_for_Workspace).OpenHelpFile()
+		HelpLinks(HelpEnum.Keyboard_Shortcuts_for_Workspace).OpenHelpFile()
 		' Only opens the help topic and always returns Nothing.
 		Return Nothing
 	End Function
@@ -694,7 +694,7 @@ Partial Friend Class MDI_Form
 	End Sub
 
 	Friend Sub MNU_HelpOverview()
-		QuateBex(HelpEnum.Overview_of_Help).OpenHelpFile()
+		HelpLinks(HelpEnum.Overview_of_Help).OpenHelpFile()
 	End Sub
 
 	'Display a walk through

@@ -531,11 +531,11 @@ Partial Friend Class MDI_Form
 
     Friend Function MNU_Help_UseOfflineHelp()
         ' Toggles offline help and keeps the menu check equal to the new mode.
-        If QuateBex.OfflineMode Then
-            QuateBex.OfflineMode = False
+        If HelpLinks.OfflineMode Then
+            HelpLinks.OfflineMode = False
             mOfflineHelpToggle.Checked = False
         Else
-            QuateBex.OfflineMode = True
+            HelpLinks.OfflineMode = True
             mOfflineHelpToggle.Checked = True
         End If
 

@@ -322,7 +322,7 @@ Partial Class ModelDataControl_Form
 		End With
 	End Sub
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-		QuateBex(HelpEnum.Model_Data_Control_Window).OpenHelpFile()
+		HelpLinks(HelpEnum.Model_Data_Control_Window).OpenHelpFile()
 	End Sub
 	Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
 		If EXE_Mode Then On Error Resume Next

@@ -1901,7 +1901,7 @@ NextNode:
     End Function
 
     Private Sub ModelDiagnostics_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
-        HelpSource.QuateBex.Item(HelpSource.HelpEnum.Model_Diagnostic_Window).OpenHelpFile()
+        HelpSource.HelpLinks.Item(HelpSource.HelpEnum.Model_Diagnostic_Window).OpenHelpFile()
         ' Cancelling stops the default WinForms help-cursor mode after the help file is opened.
         e.Cancel = True
     End Sub

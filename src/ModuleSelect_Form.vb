@@ -520,6 +520,6 @@ Friend Class ModuleSelect_Form
     End Sub
 
 	Private Sub BTN_Help_Click(sender As Object, e As EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Module_Overview).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Module_Overview).OpenHelpFile()
     End Sub
 End Class

@@ -220,7 +220,7 @@ Public Class NewVersionWelcome
         MoreButton.AllowHtmlString = True
 
         ' Always opens the NewInThisVersion help topic, whatever the language.
-        AddHandler MoreButton.ItemClick, Sub() HelpSource.QuateBex(HelpSource.HelpEnum.NewInThisVersion).OpenHelpFile()
+        AddHandler MoreButton.ItemClick, Sub() HelpSource.HelpLinks(HelpSource.HelpEnum.NewInThisVersion).OpenHelpFile()
 
         BackstageView.Items.Add(MoreButton)
 
@@ -390,9 +390,9 @@ Public Class NewVersionWelcome
         ' Enum.TryParse also accepts numeric strings. Anything that does not parse opens the Home
         ' topic.
         If [Enum].TryParse(e.Link, result) Then
-            HelpSource.QuateBex(result).OpenHelpFile()
+            HelpSource.HelpLinks(result).OpenHelpFile()
         Else
-            HelpSource.QuateBex(HelpSource.HelpEnum.Home).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Home).OpenHelpFile()
         End If
     End Sub
 

@@ -80,7 +80,7 @@ ErrHandler:
 	End Sub
 	
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-		QuateBex(HelpEnum.Diameter_Window).OpenHelpFile()
+		HelpLinks(HelpEnum.Diameter_Window).OpenHelpFile()
 	End Sub
 	
 	Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

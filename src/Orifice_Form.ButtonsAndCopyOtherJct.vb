@@ -245,7 +245,7 @@ Partial Friend Class Orifice_Form
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 
 
-        HelpSource.QuateBex(HelpSource.HelpEnum.Orifice_Specifications_Window).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Orifice_Specifications_Window).OpenHelpFile()
 
     End Sub
 
@@ -414,7 +414,7 @@ Partial Friend Class Orifice_Form
         If Not LoadFlag And CType(CMB_CustomList, ComboBox).Text = "What is this?" Then
 
             'open help file
-            HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 
             'reset combo box
             LoadFlag = True

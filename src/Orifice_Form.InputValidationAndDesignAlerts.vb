@@ -273,7 +273,7 @@ ErrHandler:
 
     End Sub
     Private Sub LBL_LayersInfoHelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        QuateBex(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpLinks(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
     Private Sub ValidateControlInputs() Handles CHK_ElevationSame.CheckedChanged,
         CMB_BackPressureUnits.SelectedIndexChanged,

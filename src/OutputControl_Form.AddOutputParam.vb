@@ -385,7 +385,7 @@ Partial Friend Class OutputControl_Form
 
     Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Help.Click
         ' Opens the help topic for this window.
-        HelpSource.QuateBex(HelpSource.HelpEnum.Output_Control_Window).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Output_Control_Window).OpenHelpFile()
 
     End Sub
 #End Region

@@ -20,7 +20,7 @@ Friend Class OutputTimeFrame_Form
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 
-        QuateBex(HelpEnum.Output_File_Time_Frame).OpenHelpFile()
+        HelpLinks(HelpEnum.Output_File_Time_Frame).OpenHelpFile()
 
     End Sub
 

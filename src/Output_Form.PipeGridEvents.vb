@@ -578,7 +578,7 @@ Partial Friend Class Output_Form
             ' Control = 2 and Alt = 4, added together when more than one is held.
             Dim Shift As Integer = (.KeyData \ &H10000)
             'Get help key
-            If KeyCode = Keys.F1 Then HelpSource.QuateBex(HelpSource.HelpEnum.Warnings).OpenHelpFile()
+            If KeyCode = Keys.F1 Then HelpSource.HelpLinks(HelpSource.HelpEnum.Warnings).OpenHelpFile()
         End With
     End Sub
 
@@ -590,7 +590,7 @@ Partial Friend Class Output_Form
             Dim KeyCode As Integer = e.KeyCode
             Dim Shift As Integer = (.KeyData \ &H10000)
             'Get help key
-            If KeyCode = Keys.F1 Then HelpSource.QuateBex(HelpSource.HelpEnum.Warnings).OpenHelpFile()
+            If KeyCode = Keys.F1 Then HelpSource.HelpLinks(HelpSource.HelpEnum.Warnings).OpenHelpFile()
         End With
     End Sub
 #End Region

@@ -444,7 +444,7 @@ Partial Friend Class Output_Form
     Private Sub TreeHyperLinkClick(sender As Object, e As DevExpress.Utils.OpenHyperlinkEventArgs)
 
         ' The link text of the clicked hyperlink picks the help topic to open.
-        QuateBex(e.Link).OpenHelpFile()
+        HelpLinks(e.Link).OpenHelpFile()
 
     End Sub
 

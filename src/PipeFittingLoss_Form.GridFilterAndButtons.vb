@@ -328,7 +328,7 @@ Partial Friend Class PipeFittingLoss_Form
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 
-        QuateBex(HelpEnum.Additional_Minor_Losses).OpenHelpFile()
+        HelpLinks(HelpEnum.Additional_Minor_Losses).OpenHelpFile()
 
     End Sub
 

@@ -376,9 +376,9 @@ Partial Friend Class Pipe_Form
 
     Private Sub BTN_AmbientHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If CMB_HeatTransferModel.RENVEVIAListSelectedValue() = 7 Then
-            QuateBex(HelpEnum.Buried_Pipes).OpenHelpFile()
+            HelpLinks(HelpEnum.Buried_Pipes).OpenHelpFile()
         Else
-            QuateBex(HelpEnum.Convective_Heat_Transfer).OpenHelpFile()
+            HelpLinks(HelpEnum.Convective_Heat_Transfer).OpenHelpFile()
         End If
     End Sub
 

@@ -475,10 +475,10 @@ Partial Friend Class Pipe_Form
 	Private Sub BTN_FluidProperties_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_FluidProperties.Click
 	End Sub
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Pipe_Specifications_Window).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Pipe_Specifications_Window).OpenHelpFile()
 	End Sub
 	Private Sub BTN_Help_Wavespeed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        HelpSource.QuateBex(HelpSource.HelpEnum.Wavespeed).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Wavespeed).OpenHelpFile()
     End Sub
 
     ''' <summary>

@@ -31,11 +31,11 @@ Partial Friend Class PrintAdvanced_Form
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
         Select Case mvarFormUsageType
             Case formusageEnum.formusagePrint
-                Call HelpSource.QuateBex(HelpSource.HelpEnum.Print_Preview_Special).OpenHelpFile()
+                Call HelpSource.HelpLinks(HelpSource.HelpEnum.Print_Preview_Special).OpenHelpFile()
             Case formusageEnum.formusageCopy
-                Call HelpSource.QuateBex(HelpSource.HelpEnum.Copy_Graphics).OpenHelpFile()
+                Call HelpSource.HelpLinks(HelpSource.HelpEnum.Copy_Graphics).OpenHelpFile()
             Case formusageEnum.formusageFile
-                Call HelpSource.QuateBex(HelpSource.HelpEnum.Export_as_Picture).OpenHelpFile()
+                Call HelpSource.HelpLinks(HelpSource.HelpEnum.Export_as_Picture).OpenHelpFile()
         End Select
     End Sub
 

@@ -92,9 +92,9 @@ Friend Class PrintFormat_Form
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 		Select Case mvarFormatType
 			Case FormatOutputEnum.Print
-				QuateBex(HelpEnum.Print_Format_Content_Tools_Menu).OpenHelpFile()
+				HelpLinks(HelpEnum.Print_Format_Content_Tools_Menu).OpenHelpFile()
 			Case Else
-				QuateBex(HelpEnum.Print_Format_Export_File_Menu).OpenHelpFile()
+				HelpLinks(HelpEnum.Print_Format_Export_File_Menu).OpenHelpFile()
         End Select
     End Sub
 

@@ -314,7 +314,7 @@ Partial Friend Class PumpSuggestForm
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Suggest_Pump).OpenHelpFile()
+        HelpLinks(HelpEnum.Suggest_Pump).OpenHelpFile()
     End Sub
 
     Public Sub ProcessFileInfos(ByVal FileInfos() As System.IO.FileInfo)

@@ -417,7 +417,7 @@ Partial Friend Class Pump_Form
     End Sub
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
-        QuateBex(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpLinks(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Help_RecipSuctionTiming_Click_1(sender As Object, e As EventArgs)
@@ -488,13 +488,13 @@ Partial Friend Class Pump_Form
         ' Opens the help file for the running application. For any other application nothing
         ' opens.
         If GetAppNumber(text) = RENVEVIAApplication.Pump Then
-            QuateBex(HelpEnum.Pump_Acceleration_Head).OpenHelpFile()
+            HelpLinks(HelpEnum.Pump_Acceleration_Head).OpenHelpFile()
         Else
             ' Cleared again before the second GetAppNumber call.
             text = ""
             If GetAppNumber(text) = RENVEVIAApplication.Compressor Then
                 'Opens compressor help file
-                QuateBex(HelpEnum.ReciprocatingCompressor).OpenHelpFile()
+                HelpLinks(HelpEnum.ReciprocatingCompressor).OpenHelpFile()
             Else
                 ' Do nothing.
             End If

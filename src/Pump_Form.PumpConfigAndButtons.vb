@@ -470,7 +470,7 @@ Partial Friend Class Pump_Form
         JctCostForm.ShowDialog(Me)
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Pump_Compressor_Fan_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Pump_Compressor_Fan_Specifications_Window).OpenHelpFile()
     End Sub
     Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
         Dim JumpForm As CodeBase.FindWkspcObjects_Form
@@ -644,7 +644,7 @@ Partial Friend Class Pump_Form
         ' The "What is this?" entry opens help and reloads the list under LoadFlag, so the reload
         ' does not re-enter this handler.
         If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-            QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             LoadFlag = True
             LoadCustomData(CMB_CustomList, ComponentTypeEnum.DB_Compressor)
             LoadFlag = False

@@ -289,11 +289,11 @@ Partial Friend Class Pump_Form
     End Sub
 
     Private Sub BTN_Help_TakeoffFlow_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        QuateBex(HelpEnum.Interstage_Bleed_Pump).OpenHelpFile()
+        HelpLinks(HelpEnum.Interstage_Bleed_Pump).OpenHelpFile()
     End Sub
 
     Private Sub BTN_PDAccHead_Help_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        QuateBex(HelpEnum.Pump_Acceleration_Head).OpenHelpFile()
+        HelpLinks(HelpEnum.Pump_Acceleration_Head).OpenHelpFile()
     End Sub
 
 

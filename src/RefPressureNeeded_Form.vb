@@ -33,7 +33,7 @@ Friend Class RefPressureNeeded_Form
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 
-        Call HelpSource.QuateBex(HelpSource.HelpEnum.The_Role_of_Pressure_Junctions).OpenHelpFile()
+        Call HelpSource.HelpLinks(HelpSource.HelpEnum.The_Role_of_Pressure_Junctions).OpenHelpFile()
 
     End Sub
 

@@ -60,7 +60,7 @@ Partial Friend Class ReliefValve_Form
 	End Sub
 
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-		HelpSource.QuateBex(HelpSource.HelpEnum.Relief_Valve_Specifications_Window).OpenHelpFile()
+		HelpSource.HelpLinks(HelpSource.HelpEnum.Relief_Valve_Specifications_Window).OpenHelpFile()
 
 	End Sub
 	

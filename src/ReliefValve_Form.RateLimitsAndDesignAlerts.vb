@@ -542,7 +542,7 @@ Partial Friend Class ReliefValve_Form
             ' The help entry opens help, then reloads the list with LoadFlag set so the reload's
             ' own selection events do nothing.
             If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-                HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+                HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
                 LoadFlag = True
                 LoadCustomData(CMB_CustomList, enuTreeViewData.Junction)
                 LoadFlag = False

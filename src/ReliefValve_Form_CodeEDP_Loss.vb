@@ -61,7 +61,7 @@ Partial Friend Class ReliefValve_Form
     End Sub
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        Call HelpSource.QuateBex(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile
+        Call HelpSource.HelpLinks(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile
     End Sub
 
 End Class

@@ -53,7 +53,7 @@ Friend Class Renumber_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Renumbering_the_Workspace_Objects).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Renumbering_the_Workspace_Objects).OpenHelpFile()
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

@@ -23,7 +23,7 @@ Friend Class ScaleTable_Form
 	End Sub
 	Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Help.Click
 		
-        QuateBex(HelpEnum.Scale_Tables).OpenHelpFile()
+        HelpLinks(HelpEnum.Scale_Tables).OpenHelpFile()
 		
 	End Sub
 

@@ -358,7 +358,7 @@ Public Class ScenarioCompare_Form
 
     Private Sub BTN_Help_Click(sender As Object, e As EventArgs) Handles BTN_Help.Click
 
-        QuateBex(HelpEnum.Scenario_Comparison_Tool).OpenHelpFile()
+        HelpLinks(HelpEnum.Scenario_Comparison_Tool).OpenHelpFile()
 
     End Sub
 

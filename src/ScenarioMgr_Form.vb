@@ -214,7 +214,7 @@ Friend Class ScenarioMgr_Form
         End If
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        Call QuateBex(HelpEnum.Scenario_Manager).OpenHelpFile()
+        Call HelpLinks(HelpEnum.Scenario_Manager).OpenHelpFile()
     End Sub
 
     Private Sub BTN_NewScenario_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_NewScenario.Click

@@ -172,7 +172,7 @@ Partial Friend Class Screen_Form
 			' This test comes before the LoadFlag exit. Reloading the list with LoadFlag set makes
 			' the events it raises return early instead of reopening help.
 			If Not LoadFlag And CMB_CustomList.Text = "What is this?" Then
-				QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+				HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 				
 				LoadFlag = True
 				LoadCustomData(CMB_CustomList, ComboListEqptEnum.Loss_JunctionEnum)

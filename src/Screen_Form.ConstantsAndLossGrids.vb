@@ -509,7 +509,7 @@ Partial Friend Class Screen_Form
         ButtonFlash(False)
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Screen_Specifications_Window).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Screen_Specifications_Window).OpenHelpFile()
     End Sub
 
 End Class

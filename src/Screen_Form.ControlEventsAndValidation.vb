@@ -377,7 +377,7 @@ Partial Friend Class Screen_Form
 #Region " Help Labels "
 
 	Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-		QuateBex(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+		HelpLinks(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
 	End Sub
 
 #End Region  'Help Labels

@@ -305,7 +305,7 @@ Friend Class SelectSpecial_Form
         Me.Close()
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.QuateBex(HelpSource.HelpEnum.Select_Special).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Select_Special).OpenHelpFile()
     End Sub
     ''' <summary>
     ''' The designer sets BTN_OK's DialogResult to Cancel, so this assignment is what makes OK

@@ -629,7 +629,7 @@ Partial Friend Class Separator_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Separator_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Separator_Specifications_Window).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Jump_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_Jump.Click
@@ -849,7 +849,7 @@ Partial Friend Class Separator_Form
             ' The help entry in the list is not a library item: it opens help and reloads the list
             ' under LoadFlag, so the reload does not start a load.
             If CMB_CustomList.Text = "What is this?" Then
-                QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+                HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
                 LoadFlag = True
                 LoadCustomData(CMB_CustomList, 26)
                 LoadFlag = False

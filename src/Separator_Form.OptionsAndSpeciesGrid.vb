@@ -131,7 +131,7 @@ Partial Class Separator_Form
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
 
-        QuateBex.Item(HelpEnum.Home).OpenHelpFile()
+        HelpLinks.Item(HelpEnum.Home).OpenHelpFile()
 
     End Sub
 

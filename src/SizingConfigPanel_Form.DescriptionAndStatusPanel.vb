@@ -165,7 +165,7 @@ Partial Class SizingConfigPanel_Form
         End Select
 
         ' Only the help topic differs per link; opening the help file is the same for every case.
-        HelpSource.QuateBex(HelpIdx).OpenHelpFile()
+        HelpSource.HelpLinks(HelpIdx).OpenHelpFile()
 
     End Sub
 

@@ -521,9 +521,9 @@ Partial Friend Class SizingSummary_Form
         Const ProcName As String = "BTN_Help_Click"
 
         If IsAutomatedSizingUsedAny() Then
-            QuateBex(HelpEnum.Optimization_Summary_Window).OpenHelpFile()
+            HelpLinks(HelpEnum.Optimization_Summary_Window).OpenHelpFile()
         Else
-            QuateBex(HelpEnum.Cost_Summary_Window).OpenHelpFile()
+            HelpLinks(HelpEnum.Cost_Summary_Window).OpenHelpFile()
         End If
 
     End Sub

@@ -234,7 +234,7 @@ Friend Class SolutionProgress_Form
         TIM_Auto.Enabled = False
         UseTimer = False
 
-        QuateBex(HelpEnum.Solution_Progress_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Solution_Progress_Window).OpenHelpFile()
     End Sub
 
     Private Sub tsHistory_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tsHistory.Click
@@ -1051,7 +1051,7 @@ Friend Class SolutionProgress_Form
     Private Sub LBL_LongRuntimeReasons_HyperlinkClick(sender As Object, e As HyperlinkClickEventArgs) Handles LBL_LongRuntimeReasons.HyperlinkClick
 
         'Show the appropriate help topic
-        QuateBex(CInt(e.Link)).OpenHelpFile()
+        HelpLinks(CInt(e.Link)).OpenHelpFile()
 
     End Sub
 

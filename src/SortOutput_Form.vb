@@ -23,7 +23,7 @@ Friend Class SortOutput_Form
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 
-        HelpSource.QuateBex(HelpSource.HelpEnum.Sort_Tables).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Sort_Tables).OpenHelpFile()
 
     End Sub
 

@@ -65,7 +65,7 @@ Partial Friend Class Spray_Form
 	End Sub
 
 	Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Help.Click
-		QuateBex(HelpEnum.Spray_Discharge_Specifications_Window).OpenHelpFile()
+		HelpLinks(HelpEnum.Spray_Discharge_Specifications_Window).OpenHelpFile()
 	End Sub
 
 	Private Sub BTN_Jump_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Jump.Click
@@ -301,7 +301,7 @@ Partial Friend Class Spray_Form
 			' The help entry also reloads the list. LoadFlag stays set meanwhile, so the
 			' change events raised by the reload do nothing.
 			If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-				QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+				HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 				LoadFlag = True
 				Call LoadCustomData(CMB_CustomList, 16)
 				LoadFlag = False

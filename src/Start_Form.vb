@@ -561,10 +561,10 @@ Partial Friend Class Start_Form
 
             My.Application.DoEvents()
 
-            HelpSource.QuateBex = New HelpSource.QuateBexClass()
+            HelpSource.HelpLinks = New HelpSource.HelpLinksClass()
 
             If Not EXE_Mode Then
-                HelpSource.QuateBex.DisplayExceptionsAsAssertionFailures = True
+                HelpSource.HelpLinks.DisplayExceptionsAsAssertionFailures = True
             End If
 
             SolutionUtilitiesData.ParametricStudyManager = New Manager

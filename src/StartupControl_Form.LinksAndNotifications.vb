@@ -19,7 +19,7 @@ Partial Friend Class StartupControl_Form
 
         ' sender is late-bound and matched by Name, so every link label must keep a distinct Name.
         If sender.Name = LLBL_NewFeatures.Name Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.NewInThisVersion).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.NewInThisVersion).OpenHelpFile()
             Exit Sub
         End If
 
@@ -56,7 +56,7 @@ Partial Friend Class StartupControl_Form
         End If
 
         If sender.Name = LLBL_ExamplesUS.Name Then
-            HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview).OpenHelpFile()
             Exit Sub
         End If
 
@@ -66,15 +66,15 @@ Partial Friend Class StartupControl_Form
             If GetAppNumber("") = 1 Then
                 ' This overwrites the shared help entry's URL, so later opens of this entry
                 ' anywhere use the same address.
-                HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/fathom14metric/Examples/Overview.html"
+                HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/fathom14metric/Examples/Overview.html"
             ElseIf GetAppNumber("") = 6 Then
-                HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/arrow11metric/Examples/Overview.html"
+                HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/arrow11metric/Examples/Overview.html"
             ElseIf GetAppNumber("") = 9 Then
-                HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/impulse11metric/Examples/Overview.html"
+                HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/impulse11metric/Examples/Overview.html"
             ElseIf GetAppNumber("") = 20 Then
-                HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/xstream4metric/Examples/Overview.html"
+                HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).URL = "https://docs.vendor.example/xstream4metric/Examples/Overview.html"
             End If
-            HelpSource.QuateBex(HelpSource.HelpEnum.Examples_Overview_Metric).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Examples_Overview_Metric).OpenHelpFile()
             Exit Sub
         End If
 

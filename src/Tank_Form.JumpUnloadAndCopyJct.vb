@@ -166,7 +166,7 @@ Partial Friend Class Tank_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Reservoir_Tank_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Reservoir_Tank_Specifications_Window).OpenHelpFile()
     End Sub
 
 
@@ -402,7 +402,7 @@ Partial Friend Class Tank_Form
             ' re-entering this handler.
             If LoadFlag = False And Me.CMB_CustomList.Text = "What is this?" Then
                 'open help file
-                QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+                HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
                 LoadFlag = True
 
                 Junction_Mod.LoadCustomData(Me.CMB_CustomList, 2)

@@ -8,7 +8,7 @@ Friend Class TeeArrangementInvalid_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Tee_Wye_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Tee_Wye_Specifications_Window).OpenHelpFile()
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

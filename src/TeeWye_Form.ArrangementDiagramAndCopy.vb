@@ -274,7 +274,7 @@ Partial Friend Class TeeWye_Form
 		'   Add Custom content
 		'=========================================================================
 		If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-			HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+			HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 			LoadFlag = True
 			LoadCustomData(CMB_CustomList, CustomDataRecord.CustomDataObjectEnum.Junction)
 			LoadFlag = False

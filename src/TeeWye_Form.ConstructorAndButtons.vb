@@ -206,7 +206,7 @@ Partial Friend Class TeeWye_Form
     End Sub
 
     Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Tee_Wye_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Tee_Wye_Specifications_Window).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Jump_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Jump.Click

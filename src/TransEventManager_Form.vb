@@ -549,6 +549,6 @@ Friend Class TransEventManager_Form
     End Sub
 
     Private Sub BTN_Help_Click(sender As Object, e As EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Multi_Condition_Events).OpenHelpFile()
+        HelpLinks(HelpEnum.Multi_Condition_Events).OpenHelpFile()
     End Sub
 End Class

@@ -240,7 +240,7 @@ Partial Friend Class TransferEPA_Form
     End Sub
 
     Private Sub btn_Help_Click(sender As Object, e As EventArgs) Handles btn_Help.Click
-        QuateBex(HelpEnum.EPA_Import).OpenHelpFile()
+        HelpLinks(HelpEnum.EPA_Import).OpenHelpFile()
     End Sub
 
 End Class

@@ -49,11 +49,11 @@ Partial Friend Class TransferPipeLayout_Form
     Private Sub btn_Help_Click(sender As Object, e As EventArgs) Handles btn_Help.Click
         Select Case FormUsage
             Case FormUsageEnum.FormUsageENumCNF
-                QuateBex(HelpEnum.Caesar_Import).OpenHelpFile()
+                HelpLinks(HelpEnum.Caesar_Import).OpenHelpFile()
             Case FormUsageEnum.FormUsageENumPCF
-                QuateBex(HelpEnum.PCF_Import).OpenHelpFile()
+                HelpLinks(HelpEnum.PCF_Import).OpenHelpFile()
             Case FormUsageEnum.FormUsageENumEPA
-                QuateBex(HelpEnum.EPA_Import).OpenHelpFile()
+                HelpLinks(HelpEnum.EPA_Import).OpenHelpFile()
         End Select
     End Sub
 

@@ -277,7 +277,7 @@ Partial Friend Class UserOptions_Form
                 helpsection = HelpEnum.UserOptions_Sizing_Preferences
 
         End Select
-        QuateBex(helpsection).OpenHelpFile()
+        HelpLinks(helpsection).OpenHelpFile()
 
     End Sub
 

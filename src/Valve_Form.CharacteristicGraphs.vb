@@ -686,7 +686,7 @@ Partial Friend Class Valve_Form
     End Sub
 
     Private Sub BTN_AltLossInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        HelpSource.QuateBex(HelpSource.HelpEnum.Bend_3_K).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Bend_3_K).OpenHelpFile()
     End Sub
 
     Private Sub OPT_SpecialCondition_Closed_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_SpecialCondition_Closed.CheckedChanged

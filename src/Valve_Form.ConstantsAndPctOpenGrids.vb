@@ -564,7 +564,7 @@ Partial Friend Class Valve_Form
 #Region "Help Button"
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
         'Open the valve help file
-        HelpSource.QuateBex(HelpSource.HelpEnum.Valve_Specifications_Window).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Valve_Specifications_Window).OpenHelpFile()
 
     End Sub
 #End Region

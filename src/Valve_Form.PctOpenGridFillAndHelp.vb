@@ -425,7 +425,7 @@ Partial Friend Class Valve_Form
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles _
         LBL_LayersInfoHelp.LinkClicked
-        HelpSource.QuateBex.Item(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpSource.HelpLinks.Item(HelpSource.HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
     ''' <summary>

@@ -223,7 +223,7 @@ ExitSub:
             ' The help entry is not real data. The list is reloaded with LoadFlag set so the
             ' reload does not run this handler again.
             If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-                HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+                HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
                 LoadFlag = True
                 Junction_Mod.LoadCustomData(CMB_CustomList, 8)
                 LoadFlag = False

@@ -16,7 +16,7 @@ Partial Friend Class Venturi_Form
 			' reloaded under LoadFlag, so the change event raised by the reload returns early and
 			' does not run this handler again.
 			If LoadFlag = False And CMB_CustomList.Text = "What is this?" Then
-				HelpSource.QuateBex(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+				HelpSource.HelpLinks(HelpSource.HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
 				LoadFlag = True
 				LoadCustomData(CMB_CustomList, 13)
 				LoadFlag = False

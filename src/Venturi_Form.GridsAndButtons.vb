@@ -402,7 +402,7 @@ EventExitSub:
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Venturi_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Venturi_Specifications_Window).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Jump_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click

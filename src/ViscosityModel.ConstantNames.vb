@@ -6,35 +6,35 @@ Partial Class ViscosityModel
 
     ''' <summary>First constant of every model with constants: Duffy and Brecht &amp; Heller, K of
     ''' the power law and Herschel-Bulkley, Rc of the Bingham plastic.</summary>
-    Friend ReadOnly Property ISSCINGLEVIS() As Single
+    Friend ReadOnly Property FirstViscosityConstant() As Single
         Get
             Return mvarViscosityConstant(1)
         End Get
     End Property
 
     ''' <summary>Power law exponent n (constant 2).</summary>
-    Friend ReadOnly Property ISSCINGLEVISN() As Single
+    Friend ReadOnly Property PowerLawExponentN() As Single
         Get
             Return mvarViscosityConstant(2)
         End Get
     End Property
 
     ''' <summary>Bingham plastic yield stress Sy (constant 2).</summary>
-    Friend ReadOnly Property ISSCINGLEVISF() As Single
+    Friend ReadOnly Property BinghamYieldStress() As Single
         Get
             Return mvarViscosityConstant(2)
         End Get
     End Property
 
     ''' <summary>Herschel-Bulkley exponent n (constant 2).</summary>
-    Friend ReadOnly Property ISSCINGLEVISn1() As Single
+    Friend ReadOnly Property HerschelBulkleyExponentN() As Single
         Get
             Return mvarViscosityConstant(2)
         End Get
     End Property
 
     ''' <summary>Herschel-Bulkley yield stress (constant 3).</summary>
-    Friend ReadOnly Property ISSCINGLEVISTAUY() As Single
+    Friend ReadOnly Property HerschelBulkleyYieldStress() As Single
         Get
             Return mvarViscosityConstant(3)
         End Get

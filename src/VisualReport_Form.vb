@@ -999,7 +999,7 @@ Partial Friend Class VisualReport_Form
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        HelpSource.QuateBex(HelpSource.HelpEnum.Layers_VisualReport).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Layers_VisualReport).OpenHelpFile()
     End Sub
 
     Private Sub LinkLBL_HideVisualReport_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLBL_HideVisualReport.LinkClicked

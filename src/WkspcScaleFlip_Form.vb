@@ -53,7 +53,7 @@ Friend Class WkspcScaleFlip_Form
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 
-        HelpSource.QuateBex(HelpSource.HelpEnum.Scale_flip_Workspace_Description).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Scale_flip_Workspace_Description).OpenHelpFile()
 
     End Sub
 

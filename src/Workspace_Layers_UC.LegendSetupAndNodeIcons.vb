@@ -130,7 +130,7 @@ Partial Public Class Workspace_Layers_UC
             quickInfoForm.BringToFront()
             quickInfoForm.Show()
         Else
-            HelpSource.QuateBex(HelpSource.HelpEnum.Layers).OpenHelpFile()
+            HelpSource.HelpLinks(HelpSource.HelpEnum.Layers).OpenHelpFile()
         End If
     End Sub
 

@@ -147,7 +147,7 @@ Namespace AnalysisSetup
                         If Not LocalFluidData.ViscosityData.chb = .LocalFluidData.ViscosityData.chb Then
                             Return False
                         End If
-                        ' the ISSCINGLEVIS/ (l_2..ISSCLX) are the model dependent variables
+                        ' the FirstViscosityConstant/ (l_2..ISSCLX) are the model dependent variables
                         If Not LocalFluidData.ViscosityData.IsEquivalentTo(.LocalFluidData.ViscosityData) Then
                             Return False
                         End If
@@ -510,25 +510,25 @@ Namespace AnalysisSetup
                     Case ViscosityModel.ViscosityModelEnum.VISCOS_DUFFY
                         ' Writing "Not x > 0" makes zero, negative and NaN values all count as
                         ' missing.
-                        If Not .ISSCINGLEVIS > 0 Then
+                        If Not .FirstViscosityConstant > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
                     Case ViscosityModel.ViscosityModelEnum.VISCOS_BRECHT
-                        If Not .ISSCINGLEVIS > 0 Then
+                        If Not .FirstViscosityConstant > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
                     Case ViscosityModel.ViscosityModelEnum.VISCOS_POWLAW
-                        If Not .ISSCINGLEVIS > 0 Then
+                        If Not .FirstViscosityConstant > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
-                        If Not .ISSCINGLEVISN > 0 Then
+                        If Not .PowerLawExponentN > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
                     Case ViscosityModel.ViscosityModelEnum.VISCOS_BINGHAM
-                        If Not .ISSCINGLEVIS > 0 Then
+                        If Not .FirstViscosityConstant > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
-                        If Not .ISSCINGLEVISF > 0 Then
+                        If Not .BinghamYieldStress > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
                     ' VISCOS_MISSING has no checks and falls through to OptionalUserDefined.
@@ -543,13 +543,13 @@ Namespace AnalysisSetup
                             End If
                         End If
                     Case ViscosityModel.ViscosityModelEnum.VISCOS_HERSCHEL_BULKLEY
-                        If Not .ISSCINGLEVIS > 0 Then
+                        If Not .FirstViscosityConstant > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
-                        If Not .ISSCINGLEVISn1 > 0 Then
+                        If Not .HerschelBulkleyExponentN > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
-                        If Not .ISSCINGLEVISTAUY > 0 Then
+                        If Not .HerschelBulkleyYieldStress > 0 Then
                             Return AnalysisSetup.Status.Undefined
                         End If
 

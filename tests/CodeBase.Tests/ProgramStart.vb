@@ -121,7 +121,7 @@ Friend Module ProgramStart
         FORMMDI.Visible = True
         FORMMDI.SetActiveForm(FORMWorkspace)
         System.Windows.Forms.Application.DoEvents()
-        HelpSource.QuateBex = New HelpSource.QuateBexClass()
+        HelpSource.HelpLinks = New HelpSource.HelpLinksClass()
         SolutionUtilitiesData.ParametricStudyManager = New CodeBase.Parametric.Manager
         ' The modal start-up window (StartupControl_Form) and what follows its closing are not run:
         ' the start goes on as when that window is turned off in the preferences (ShowStartUpWindow).
