@@ -33,7 +33,7 @@ Imports Northwoods.Go.Draw
     ''' <summary>
     ''' This initializer reads the base GridLineColor at construction.
     ''' </summary>
-    Private mDradaVanLineColor As Color = GridLineColor
+    Private mRENVEVIAGridLineColor As Color = GridLineColor
     Friend Property AFTListPipesSelected As New List(Of AFTView_Pipe)
     Friend Property AFTListJunctionsSelected As New List(Of AFTView_Junction)
     Friend Property AFTBoundsSelectedPipes As New AFTBounds
@@ -1220,14 +1220,14 @@ Imports Northwoods.Go.Draw
     ''' The color is stored separately so GridStyle can restore it after None has made the lines
     ''' transparent.
     ''' </summary>
-    Friend Property DradaVanLineColor As Color
+    Friend Property RENVEVIAGridLineColor As Color
         Get
-            Return mDradaVanLineColor
+            Return mRENVEVIAGridLineColor
         End Get
         Set(value As Color)
             GridLineColor = value
             GridMajorLineColor = value
-            mDradaVanLineColor = value
+            mRENVEVIAGridLineColor = value
         End Set
     End Property
 
@@ -1242,8 +1242,8 @@ Imports Northwoods.Go.Draw
                 GridMajorLineColor = Color.Transparent
             Else
                 MyBase.GridStyle = value
-                GridLineColor = mDradaVanLineColor
-                GridMajorLineColor = mDradaVanLineColor
+                GridLineColor = mRENVEVIAGridLineColor
+                GridMajorLineColor = mRENVEVIAGridLineColor
             End If
         End Set
     End Property
@@ -2265,9 +2265,9 @@ Imports Northwoods.Go.Draw
         If AFTPipeDrawStyle = AFTPipeDrawStyleEnum.Isometric Then
             Dim centermoved = False
 
-            Dim lnvip As Single = Single.MaxValue
-            Dim lppip As Single
-            Dim lpip2 As New PointF(AFTRotationOrigin.X, AFTRotationOrigin.Y)
+            Dim NearestDistance As Single = Single.MaxValue
+            Dim JctDistance As Single
+            Dim NearestCenter As New PointF(AFTRotationOrigin.X, AFTRotationOrigin.Y)
 
             For Each o In Selection
                 If TypeOf o Is AFTDiagramImage Then
@@ -2278,17 +2278,17 @@ Imports Northwoods.Go.Draw
                         Exit For
                     End If
 
-                    lppip = CType(Math.Abs(AFTDiagramPipeRealLink.Distance(j.Center, AFTRotationOrigin)), Single)
-                    If lppip < lnvip Then
-                        lpip2 = j.Center
-                        lnvip = lppip
+                    JctDistance = CType(Math.Abs(AFTDiagramPipeRealLink.Distance(j.Center, AFTRotationOrigin)), Single)
+                    If JctDistance < NearestDistance Then
+                        NearestCenter = j.Center
+                        NearestDistance = JctDistance
                     End If
                 End If
             Next
 
             If centermoved Then
-            ElseIf lnvip < Grid.Size.Width Then
-                AFTRotationOrigin = lpip2
+            ElseIf NearestDistance < Grid.Size.Width Then
+                AFTRotationOrigin = NearestCenter
             End If
         End If
 
@@ -2301,7 +2301,7 @@ Imports Northwoods.Go.Draw
                 Dim j As AFTView_Junction = CType(o.Parent, AFTView_Junction)
                 If j.AFTJunction.Locked Then
                     Dim Message As String = "Some of the objects you are trying to rotate are locked. Do you still want to rotate the objects?"
-                    If ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0) = DialogResult.Yes Then
+                    If ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0) = DialogResult.Yes Then
                         Exit For
                     Else
                         Exit Sub
@@ -2311,7 +2311,7 @@ Imports Northwoods.Go.Draw
                 Dim ar As AFTView_Pipe = CType(o, AFTView_Pipe)
                 If ar.AFTPipe.Locked Then
                     Dim Message As String = "Some of the objects you are trying to rotate are locked. Do you still want to rotate the objects?"
-                    If ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, CType(-1, HelpSource.HelpEnum), MessageBoxDefaultButton.Button1, Nothing, 0) = DialogResult.Yes Then
+                    If ShowMessage(Message, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0) = DialogResult.Yes Then
                         Exit For
                     Else
                         Exit Sub

@@ -135,7 +135,7 @@ Friend Class Deadend_Form
             cCHK_ElevationSame = New CheckBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
@@ -145,12 +145,12 @@ Friend Class Deadend_Form
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -270,9 +270,9 @@ Friend Class Deadend_Form
             cTXT_UserBaseArea = New TextBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As SelteVel Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As UnitComboBox Implements Junction_Mod.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            cCMB_UserBaseAreaUnits = New SelteVel
+            cCMB_UserBaseAreaUnits = New UnitComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_BaseArea() As TextBox Implements Junction_Mod.iCommonJunctionForm.cTXT_BaseArea
@@ -423,7 +423,7 @@ Friend Class Deadend_Form
         CheckNotesOnTab(Me.TAB_Notes, Me.TXT_Notes.Text)
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        QuateBex(HelpEnum.Dead_End_Specifications_Window).OpenHelpFile()
+        HelpLinks(HelpEnum.Dead_End_Specifications_Window).OpenHelpFile()
     End Sub
     Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
         'Input a jump index from another specification window
@@ -825,7 +825,7 @@ Friend Class Deadend_Form
         ' The "What is this?" entry only opens help. The list is reloaded under LoadFlag so the
         ' reload does not re-enter this handler.
         If Not Me.LoadFlag And CMB_CustomList.Text = "What is this?" Then
-            QuateBex(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
+            HelpLinks(HelpEnum.Adding_Custom_Junction_Data_to_the_Component_Database).OpenHelpFile()
             Me.LoadFlag = True
             Call LoadCustomData(Me.CMB_CustomList, 11)
             Me.LoadFlag = False
@@ -1215,7 +1215,7 @@ Friend Class Deadend_Form
     End Sub
 
     Private Sub LBL_LayersInfoHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LBL_LayersInfoHelp.LinkClicked
-        QuateBex(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
+        HelpLinks(HelpEnum.Layers_SettingsMoved).OpenHelpFile()
     End Sub
 
     Private Sub ValidateControlInputs() Handles TXT_JctNumber.TextChanged, TXT_Elevation.TextChanged, TXT_InitialPressure.TextChanged, CMB_InitialPressureUnits.SelectedIndexChanged, CMB_InitialTemperatureUnits.SelectedIndexChanged, TXT_InitialTemperature.TextChanged

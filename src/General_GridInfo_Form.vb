@@ -52,7 +52,7 @@ Public Class General_GridInfo_Form
     Private Sub BTN_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
         ' -1 means no topic has been set; setup for the split usage sets 169.
         If (HelpTopic > -1) Then
-            HelpSource.QuateBex.Item(CType(HelpTopic, HelpSource.HelpEnum)).OpenHelpFile()
+            HelpSource.HelpLinks.Item(CType(HelpTopic, HelpSource.HelpEnum)).OpenHelpFile()
         End If
     End Sub
 
@@ -160,7 +160,7 @@ Public Class General_GridInfo_Form
             .MergeCells = Classic.MergeSettings.flexMergeFree
             .AllowSorting = AllowSortingEnum.None
             .AllowResizing = AllowResizingEnum.None
-            .InitDradaVan(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
             .InitCellDataStructForRow(0)
 
             .RowHeight(0) = 40
@@ -498,7 +498,7 @@ Public Class General_GridInfo_Form
                         .MergeCells = Classic.MergeSettings.flexMergeFree
                         .AllowSorting = AllowSortingEnum.None
                         .AllowResizing = AllowResizingEnum.None
-                        .InitDradaVan(Me.Name, True)
+                        .InitRENVEVIAGrid(Me.Name, True)
                         .InitCellDataStructForRow(0)
 
                         .RowHeight(0) = 40

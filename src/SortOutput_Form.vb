@@ -23,7 +23,7 @@ Friend Class SortOutput_Form
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
 
-        HelpSource.QuateBex(HelpSource.HelpEnum.Sort_Tables).OpenHelpFile()
+        HelpSource.HelpLinks(HelpSource.HelpEnum.Sort_Tables).OpenHelpFile()
 
     End Sub
 
@@ -180,7 +180,7 @@ Friend Class SortOutput_Form
         Dim SortKey(GridData.Rows - 1) As Integer
         Dim i, NumRows As Integer
         Dim SortingTxt As Boolean
-        Dim TempArray(GridData.Rows - 1, GridData.Cols - 1) As DradaVan.RENVEVIACellDataStruct
+        Dim TempArray(GridData.Rows - 1, GridData.Cols - 1) As RENVEVIAGrid.RENVEVIACellDataStruct
         Dim j As Integer
         Dim CancelFORM As New Cancel_Form
 

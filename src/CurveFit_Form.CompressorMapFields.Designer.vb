@@ -1,0 +1,60 @@
+Partial Class CurveFit_Form
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents OPT_AORNone As System.Windows.Forms.RadioButton
+    Friend WithEvents TXT_AORHighFlowMinSpeed As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_AORHighFlowFullSpeed As System.Windows.Forms.TextBox
+    Friend WithEvents LBL_AORFlowUnits As System.Windows.Forms.Label
+    Friend WithEvents LBL_AORFlowUnitsUpper As System.Windows.Forms.Label
+    Friend WithEvents LBL_AORFlowUnitsLower As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OPT_PORAPI610 As System.Windows.Forms.RadioButton
+    Friend WithEvents BTN_EditGrid As CodeBase.AFTButtonSplit
+    Friend WithEvents BTN_EditDensityPressures As CodeBase.AFTButtonSplit
+    Friend WithEvents BTN_EditEnthalpyPressures As CodeBase.AFTButtonSplit
+    Friend WithEvents PNL_CompressionRatioReference As System.Windows.Forms.Panel
+    Public WithEvents CMB_RefInletTemperatureUnits As UnitComboBox
+    Friend WithEvents OPT_ISOConditions As System.Windows.Forms.RadioButton
+    Friend WithEvents TXT_RefInletTemperature As System.Windows.Forms.TextBox
+    Friend WithEvents OPT_UserSpecifiedInletConditions As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_RefInletPressureUnits As UnitComboBox
+    Friend WithEvents TXT_RefInletPressure As System.Windows.Forms.TextBox
+    Public WithEvents LBL_RefInletPressure As System.Windows.Forms.Label
+    Public WithEvents LBL_RefInletTemperature As System.Windows.Forms.Label
+    Public WithEvents LBL_ReferenceFluid As System.Windows.Forms.Label
+    Public WithEvents OPT_ShearRate_TubeFlow As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ShearRate_ShearRheometerData As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_RawDataType As System.Windows.Forms.Label
+    Public WithEvents BTN_RawDataTypeInfo As System.Windows.Forms.Button
+    Public WithEvents FRM_CompressorMap_Configs As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_IGV_Angle As RENVEVIAComboBox
+    Public WithEvents CMB_CorrectedSpeed As CodeBase.RENVEVIAComboBox
+    Public WithEvents TXT_CompressorMap_ConfigName As System.Windows.Forms.TextBox
+    Public WithEvents LBL_CompressorMap_ConfigName As System.Windows.Forms.Label
+    Public WithEvents LBL_CompressoreMap_Speed As System.Windows.Forms.Label
+    Public WithEvents LBL_IGV_Angle As System.Windows.Forms.Label
+    Friend WithEvents TXT_D100 As System.Windows.Forms.TextBox
+    Friend WithEvents LBL_MaxParticleDiameter As System.Windows.Forms.Label
+    Friend WithEvents LBL_MeshDataType As System.Windows.Forms.Label
+    Public WithEvents CMB_MeshDataType As RENVEVIAComboBox
+    Public WithEvents CMB_SolidDataBase As RENVEVIAComboBox
+    Public WithEvents LBL_SolidDataBaseHdr As System.Windows.Forms.Label
+    Public WithEvents CMB_DataBase As RENVEVIAComboBox
+    Public WithEvents LBL_DataBaseHdr As System.Windows.Forms.Label
+    Friend WithEvents TAB_Graph_6 As RENVEVIATabPage
+    Friend WithEvents TAB_Graph_7 As RENVEVIATabPage
+    Public WithEvents GRA_Curve_6 As RENVEVIAGraph
+    Friend WithEvents PNL_Graph_6_Controls As System.Windows.Forms.Panel
+    Friend WithEvents BTN_CustomGraph_6 As System.Windows.Forms.Button
+    Friend WithEvents BTN_PrintGraph_6 As System.Windows.Forms.Button
+    Friend WithEvents BTN_UpdateGraph_6 As System.Windows.Forms.Button
+    Friend WithEvents TXT_MaxX_6 As System.Windows.Forms.TextBox
+    Friend WithEvents LBL_MaxX_6 As System.Windows.Forms.Label
+    Public WithEvents GRA_Curve_7 As RENVEVIAGraph
+    Friend WithEvents PNL_Graph_7_Controls As System.Windows.Forms.Panel
+    Friend WithEvents BTN_CustomGraph_7 As System.Windows.Forms.Button
+    Friend WithEvents BTN_PrintGraph_7 As System.Windows.Forms.Button
+    Friend WithEvents BTN_UpdateGraph_7 As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class HeatExchanger_Form
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
+    Public WithEvents TXT_EventValue_SecondEvent As Windows.Forms.TextBox
+    Public WithEvents CMB_EventValueUnits_SecondEvent As UnitComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
+    Public WithEvents LBL_Operator_SecondEvent As Windows.Forms.Label
+    Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
+    Public WithEvents TAB_TransientData As RENVEVIATab
+    Public WithEvents TAB_TransientData_FirstTransient As RENVEVIATabPage
+    Public WithEvents FRM_TransientTab_FirstTransient As Windows.Forms.Panel
+    Friend WithEvents BTN_EditTransGrid_FirstTransient As AFTButtonSplit
+    Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button
+    Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
+    Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
+    Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
+    Friend WithEvents BTN_EditTransGrid_SecondTransient As AFTButtonSplit
+    Public WithEvents CHK_RepeatTransient_SecondTransient As CheckBox
+    Public WithEvents BTN_ShowGraph_SecondTransient As Windows.Forms.Button
+    Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Friend WithEvents LBL_LayersInfoHelp As System.Windows.Forms.LinkLabel
+    Friend WithEvents TTP_InputInvalid As System.Windows.Forms.ToolTip
+    Public WithEvents FRM_OverallU As Windows.Forms.GroupBox
+    Public WithEvents OPT_EstimatedOverallU As Windows.Forms.RadioButton
+    Public WithEvents OPT_ConstantOverallU As Windows.Forms.RadioButton
+    Public WithEvents OPT_VariableWithFlowOverallU As Windows.Forms.RadioButton
+    Public WithEvents CMB_MetalThicknessUnits As UnitComboBox
+    Public WithEvents LBL_MetalThickness As Windows.Forms.Label
+    Public WithEvents TXT_MetalThickness As Windows.Forms.TextBox
+    Public WithEvents CMB_ConductionCoefficientUnits As UnitComboBox
+    Public WithEvents LBL_ConductionCoefficient As Windows.Forms.Label
+    Public WithEvents TXT_ConductionCoefficient As Windows.Forms.TextBox
+    Public WithEvents FRM_ReferenceConvectionCoefficient As Windows.Forms.GroupBox
+    Public WithEvents LBL_RefMassFlow As Windows.Forms.Label
+    Public WithEvents TXT_RefMassFlow As Windows.Forms.TextBox
+    Public WithEvents CMB_RefConvectionCoefficientUnits As UnitComboBox
+    Public WithEvents LBL_RefConvectionCoefficient As Windows.Forms.Label
+    Public WithEvents TXT_RefConvectionCoefficient As Windows.Forms.TextBox
+    Public WithEvents LBL_ConstantOverallU As Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class WorkspaceLayers_DisplayText_Form
+    Inherits System.Windows.Forms.UserControl
+
+    Public WithEvents LabelHeaderColorMapMin As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxDataOptions As System.Windows.Forms.GroupBox
+    Public WithEvents ButtonReverseColorSpread As System.Windows.Forms.Button
+    Public WithEvents btnSelectSpcPipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectNonePipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectAllPipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectInvertPipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectWrkPipes As System.Windows.Forms.Button
+    Public WithEvents btnSelectSpcJcts As System.Windows.Forms.Button
+    Public WithEvents btnSelectNoneJcts As System.Windows.Forms.Button
+    Public WithEvents btnSelectAllJcts As System.Windows.Forms.Button
+    Public WithEvents btnSelectInvertJcts As System.Windows.Forms.Button
+    Public WithEvents btnSelectWrkJcts As System.Windows.Forms.Button
+    Friend WithEvents txtSearchP As AFTTextBoxSearch
+    Public WithEvents BTN_WorkSpcPipe As System.Windows.Forms.Button
+    Friend WithEvents chkJctData As System.Windows.Forms.CheckBox
+    Public WithEvents BTN_WorkSpcJct As System.Windows.Forms.Button
+    Friend WithEvents chkJctNum As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSearchJ As AFTComboBoxSearch
+    Friend WithEvents chkJctName As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJctIcon As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPipeData As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPipeName As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPipeNum As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPipeLine As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents lblSelectedJct As System.Windows.Forms.Label
+    Friend WithEvents lblSelectedPipes As System.Windows.Forms.Label
+    Public WithEvents OPT_DisplayJcts_Selected As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_DisplayJcts_All As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_DisplayPipes_Selected As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_DisplayPipes_All As System.Windows.Forms.RadioButton
+    Friend WithEvents pnlGRDJct As System.Windows.Forms.Panel
+    Friend WithEvents pnlGRDPipe As System.Windows.Forms.Panel
+    Public WithEvents FRM_BackColor As System.Windows.Forms.GroupBox
+    Public WithEvents BTN_BackColor As System.Windows.Forms.Button
+    Friend WithEvents LBL_BackColor As System.Windows.Forms.Label
+    Public WithEvents BTN_ResetBackColor As System.Windows.Forms.Button
+    Friend WithEvents GRD_AvailableParameters As CodeBase.RENVEVIAGrid
+    Public WithEvents FRM_ShowPipeResults As System.Windows.Forms.Panel
+    Public WithEvents OPT_CollapsePipeResults As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ShowAllPipeResults As System.Windows.Forms.RadioButton
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents GRD_SelectedParameters As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents BTN_MakeSameUnits As System.Windows.Forms.Button
+    Public WithEvents BTN_ClearAllOutputParams As System.Windows.Forms.Button
+    Public WithEvents BTN_UsePreferred As System.Windows.Forms.Button
+    Public WithEvents BTN_RemoveOutputParam As System.Windows.Forms.Button
+    Public WithEvents BTN_AddParam As System.Windows.Forms.Button
+End Class
