@@ -263,7 +263,7 @@ Partial Public Module AFTAPIParameters
     Friend Function APIParamJunctionLiquidAccumulatorInputUnitFamily(ByVal Parameter As APIParamJunctionLiquidAccumulatorInput) As Integer
         Select Case Parameter
             Case APIParamJunctionLiquidAccumulatorInput.InitialVolume : Return UNIT_VOLUME_STD
-            Case APIParamJunctionLiquidAccumulatorInput.Elasticity : Return 12
+            Case APIParamJunctionLiquidAccumulatorInput.Elasticity : Return UNIT_PRESSURE_ABS
 
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")

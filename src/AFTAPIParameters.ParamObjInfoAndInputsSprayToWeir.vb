@@ -175,8 +175,8 @@ Partial Public Module AFTAPIParameters
         ' shares family 1 with the other area inputs. A member missing here throws even if the
         ' type and ID lookups list it.
         Select Case Parameter
-            Case APIParamJunctionSurgeTankInput.SurfacePressure : Return 6
-            Case APIParamJunctionSurgeTankInput.TankArea : Return 1
+            Case APIParamJunctionSurgeTankInput.SurfacePressure : Return UNIT_PRESSURE_GAUGE
+            Case APIParamJunctionSurgeTankInput.TankArea : Return UNIT_AREA
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -256,12 +256,12 @@ Partial Public Module AFTAPIParameters
         ' The elevations use family 0, the same family as the weir widths, heights and bottom
         ' elevations.
         Select Case Parameter
-            Case APIParamJunctionTankInput.SurfPressure : Return 6
-            Case APIParamJunctionTankInput.Temperature : Return 7
-            Case APIParamJunctionTankInput.LiqSurfElev : Return 0
+            Case APIParamJunctionTankInput.SurfPressure : Return UNIT_PRESSURE_GAUGE
+            Case APIParamJunctionTankInput.Temperature : Return UNIT_TEMPERATURE_ABS
+            Case APIParamJunctionTankInput.LiqSurfElev : Return UNIT_LENGTH
             Case APIParamJunctionTankInput.LiqSurfType : Return -1 'This parameter doesn't have a unit family so we'll just have -1 as a placeholder
-            Case APIParamJunctionTankInput.BottomElev : Return 0
-            Case APIParamJunctionTankInput.Area : Return 1
+            Case APIParamJunctionTankInput.BottomElev : Return UNIT_LENGTH
+            Case APIParamJunctionTankInput.Area : Return UNIT_AREA
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -429,12 +429,12 @@ Partial Public Module AFTAPIParameters
                 Return -1 'As of now none of these have a unit family, so just use -1
             Case APIParamJunctionValveInput.RestrictArea,
                  APIParamJunctionValveInput.CdA
-                Return 1
+                Return UNIT_AREA
             ' BackPres uses family 6, the same as the other pressure inputs.
             Case APIParamJunctionValveInput.BackPres
-                Return 6
+                Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionValveInput.BackTemp
-                Return 7
+                Return UNIT_TEMPERATURE_ABS
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -527,7 +527,7 @@ Partial Public Module AFTAPIParameters
             Case APIParamJunctionVenturiInput.CdA,
                  APIParamJunctionVenturiInput.FlowArea
 
-                Return 1
+                Return UNIT_AREA
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -608,7 +608,7 @@ Partial Public Module AFTAPIParameters
         ' widths, heights and bottom elevations share family 0 with the tank elevations.
         Select Case Parameter
             Case APIParamJunctionWeirInput.Type : Return -1 'This unit has no unit family so we'll use -1 as a placeholder
-            Case APIParamJunctionWeirInput.SurfacePressure : Return 6
+            Case APIParamJunctionWeirInput.SurfacePressure : Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionWeirInput.NotchWidth,
                  APIParamJunctionWeirInput.ChannelWidth,
                  APIParamJunctionWeirInput.UpstreamBottomElevation,
@@ -616,11 +616,11 @@ Partial Public Module AFTAPIParameters
                  APIParamJunctionWeirInput.DownstreamBottomElevation,
                  APIParamJunctionWeirInput.DownstreamWeirHeight
 
-                Return 0
+                Return UNIT_LENGTH
             Case APIParamJunctionWeirInput.UpstreamArea,
                  APIParamJunctionWeirInput.DownstreamArea
 
-                Return 1
+                Return UNIT_AREA
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -759,7 +759,7 @@ Partial Public Module AFTAPIParameters
             ' Neither sectioning input has a unit family. One is a Boolean flag and the other a
             ' count.
             Case APIParamImpulseSectioning.UseStandardVariance, APIParamImpulseSectioning.FixedSectionCount
-                Return -1
+                Return UNIT_NONE
             Case Else
                 Throw New NotImplementedException()
         End Select
@@ -811,10 +811,10 @@ Partial Public Module AFTAPIParameters
             ' Both transient stagnation pressures use family 6, the same as the junction surface
             ' pressures.
             Case APIParamGlobalResults.PressureStagnationTransientMaximum, APIParamGlobalResults.PressureStagnationTransientMinimum
-                Return 6
+                Return UNIT_PRESSURE_GAUGE
             ' A percentage, reported with no unit family.
             Case APIParamGlobalResults.MaxPercentOverAPI674Or618Limit
-                Return -1
+                Return UNIT_NONE
             Case Else
                 Throw New NotImplementedException()
         End Select

@@ -128,44 +128,44 @@ Partial Public Module AFTAPIParameters
 
         Select Case pipeInputParameter
             Case APIParamPipeInput.Length
-                Return 0
+                Return UNIT_LENGTH
             Case APIParamPipeInput.DesignFctAddLoss
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.DesignFctHT
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.DesignFct
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.SpecialCond
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.OptLevel
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.ScaleFactor
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.Name
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.InitialGuessFlowrate
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.NominalSizeSet
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.NominalSizeInc
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.NominalTypeSet
-                Return -1
+                Return UNIT_NONE
             ' ID, RoughnessVal, AnnularOD and AnnularID share code 10. Length, DuctHeight,
             ' DuctWidth and BuriedDepth share code 0. The two groups are kept apart even
             ' though all eight are Single.
             Case APIParamPipeInput.ID
                 Return 10
             Case APIParamPipeInput.DuctHeight
-                Return 0
+                Return UNIT_LENGTH
             Case APIParamPipeInput.DuctWidth
-                Return 0
+                Return UNIT_LENGTH
             Case APIParamPipeInput.FlowArea
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.WetPerim
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.SpecifiedLoss
-                Return -1
+                Return UNIT_NONE
             Case APIParamPipeInput.RoughnessVal
                 Return 10
             Case APIParamPipeInput.HeatFlux
@@ -173,23 +173,23 @@ Partial Public Module AFTAPIParameters
             Case APIParamPipeInput.HeatRate
                 Return 25
             Case APIParamPipeInput.AmbTemp
-                Return 7
+                Return UNIT_TEMPERATURE_ABS
             Case APIParamPipeInput.AmbVelo
                 Return 3
             Case APIParamPipeInput.SoilTemp
-                Return 7
+                Return UNIT_TEMPERATURE_ABS
             Case APIParamPipeInput.BuriedDepth
-                Return 0
+                Return UNIT_LENGTH
             Case APIParamPipeInput.UserExtConvectionCoeff
-                Return 17
+                Return UNIT_ENERGY_PER_TIME_AREA_TEMP
             Case APIParamPipeInput.UserIntConvectionCoeff
-                Return 17
+                Return UNIT_ENERGY_PER_TIME_AREA_TEMP
             Case APIParamPipeInput.AnnularOD
                 Return 10
             Case APIParamPipeInput.AnnularID
                 Return 10
             Case APIParamPipeInput.Material
-                Return -1
+                Return UNIT_NONE
             Case Else
                 Throw New ArgumentOutOfRangeException("pipeInputParameter")
         End Select
@@ -216,21 +216,21 @@ Partial Public Module AFTAPIParameters
 
         Select Case Parameter
             Case APIParamJunctionCommonInput.ElevIn
-                Return 0
+                Return UNIT_LENGTH
             Case APIParamJunctionCommonInput.ElevOut
-                Return 0
+                Return UNIT_LENGTH
             Case APIParamJunctionCommonInput.DesignFct
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionCommonInput.SpecialCond
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionCommonInput.OptLevel
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionCommonInput.Name
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionCommonInput.InitialGuessPressure
-                Return 6
+                Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionCommonInput.InitialGuessTemperature
-                Return 7
+                Return UNIT_TEMPERATURE_ABS
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -316,17 +316,17 @@ Partial Public Module AFTAPIParameters
 
         Select Case Parameter
             Case APIParamJunctionAirValveInput.Type
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionAirValveInput.OrificeCdAInflow
-                Return 1
+                Return UNIT_AREA
             Case APIParamJunctionAirValveInput.OrificeCdAOutflow
-                Return 1
+                Return UNIT_AREA
             Case APIParamJunctionAirValveInput.OrificeCdAIntermediate
-                Return 1
+                Return UNIT_AREA
             Case APIParamJunctionAirValveInput.GasPressure
-                Return 6
+                Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionAirValveInput.GasTemperature
-                Return 7
+                Return UNIT_TEMPERATURE_ABS
             Case APIParamJunctionAirValveInput.InitialGasMass
                 Return 28
             Case APIParamJunctionAirValveInput.CrackPressure
@@ -403,9 +403,9 @@ Partial Public Module AFTAPIParameters
     Friend Function APIParamJunctionAreaChangeInputUnitFamily(ByVal Parameter As APIParamJunctionAreaChangeInput) As Integer
         Select Case Parameter
             Case APIParamJunctionAreaChangeInput.LossValue
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionAreaChangeInput.CdA
-                Return 1
+                Return UNIT_AREA
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -450,7 +450,7 @@ Partial Public Module AFTAPIParameters
             Case APIParamJunctionAssignedFlowInput.FlowSet
                 Return -2
             Case APIParamJunctionAssignedFlowInput.FlowTemperature
-                Return 7
+                Return UNIT_TEMPERATURE_ABS
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -491,11 +491,11 @@ Partial Public Module AFTAPIParameters
     Friend Function APIParamJunctionAssignedPressureInputUnitFamily(ByVal Parameter As APIParamJunctionAssignedPressureInput) As Integer
         Select Case Parameter
             Case APIParamJunctionAssignedPressureInput.PressureSet
-                Return 6
+                Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionAssignedPressureInput.Temperature
-                Return 7
+                Return UNIT_TEMPERATURE_ABS
             Case APIParamJunctionAssignedPressureInput.CdA
-                Return 1
+                Return UNIT_AREA
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -576,19 +576,19 @@ Partial Public Module AFTAPIParameters
     Friend Function APIParamJunctionCheckValveInputUnitFamily(ByVal Parameter As APIParamJunctionCheckValveInput) As Integer
         Select Case Parameter
             Case APIParamJunctionCheckValveInput.LossValue
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionCheckValveInput.FBArea
-                Return 1
+                Return UNIT_AREA
             Case APIParamJunctionCheckValveInput.FBSpringConst
                 Return 42
             Case APIParamJunctionCheckValveInput.FBSwingDistanceToCG
-                Return 0
+                Return UNIT_LENGTH
             Case APIParamJunctionCheckValveInput.FBSwingInertia
                 Return 32
             Case APIParamJunctionCheckValveInput.FBSwingSpringTorque
                 Return 33
             Case APIParamJunctionCheckValveInput.FBTransMaxLength
-                Return 0
+                Return UNIT_LENGTH
             ' FBTransSpringForce and FBWeight share code 36.
             Case APIParamJunctionCheckValveInput.FBTransSpringForce
                 Return 36
@@ -603,11 +603,11 @@ Partial Public Module AFTAPIParameters
             Case APIParamJunctionCheckValveInput.EstVelMinVelocityToOpen
                 Return 3
             Case APIParamJunctionCheckValveInput.CustomVelPressureToOpen
-                Return 6
+                Return UNIT_PRESSURE_GAUGE
             Case APIParamJunctionCheckValveInput.Xt
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionCheckValveInput.CdA
-                Return 1
+                Return UNIT_AREA
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -679,9 +679,9 @@ Partial Public Module AFTAPIParameters
             Case APIParamJunctionControlValveInput.Setting
                 Return -2
             Case APIParamJunctionControlValveInput.FullOpenLoss
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionControlValveInput.Xt
-                Return -1
+                Return UNIT_NONE
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
@@ -722,9 +722,9 @@ Partial Public Module AFTAPIParameters
     Friend Function APIParamJunctionElbowInputUnitFamily(ByVal Parameter As APIParamJunctionElbowInput) As Integer
         Select Case Parameter
             Case APIParamJunctionElbowInput.LossValue
-                Return -1
+                Return UNIT_NONE
             Case APIParamJunctionElbowInput.CdA
-                Return 1
+                Return UNIT_AREA
             Case Else
                 Throw New ArgumentOutOfRangeException("Parameter")
         End Select
