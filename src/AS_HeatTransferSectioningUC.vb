@@ -68,7 +68,7 @@ Public Class AS_HeatTransferSectioningUC
 
             Dim i As Integer
             For i = 1 To GlobalDeclarations.MaxJctIndex
-                If JctObj(i).JctType = 15 Then
+                If JctObj(i).JctType = JunctionTypeEnum.HEAT_EXCH Then
                     ' Junctions are updated in place from index 1 to MaxJctIndex, and only those
                     ' with JctType 15 receive the count.
                     JctObj(i).JHeatExch.NumThermalHexSections = .NumHEXThermSections

@@ -3033,7 +3033,7 @@ Friend Class Branch
 
         ' Another junction that is not a branch (type 1) leaves this branch unchanged.
         If OtherJctIndex > 0 _
-        AndAlso JctObj(OtherJctIndex).JctType <> 1 Then
+        AndAlso JctObj(OtherJctIndex).JctType <> JunctionTypeEnum.BRANCH Then
             Exit Sub
         End If
 

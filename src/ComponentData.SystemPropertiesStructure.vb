@@ -140,7 +140,7 @@ Partial Friend Module ComponentData
                     End If
                 End If
 
-                If JctObj(JctJ).JctType = 17 Then   '' pump
+                If JctObj(JctJ).JctType = JunctionTypeEnum.PUMP Then   '' pump
                     With JctObj(JctJ).JPump
                         For PumpConfigIndex = 1 To .NumConfigs
                             With .PumpConfig(PumpConfigIndex)
@@ -155,7 +155,7 @@ Partial Friend Module ComponentData
                     End With
                 End If
 
-                If JctObj(JctJ).JctType = 15 Then   '' heat exchanger
+                If JctObj(JctJ).JctType = JunctionTypeEnum.HEAT_EXCH Then   '' heat exchanger
                     With JctObj(JctJ)
                         Index = RawDataManager.AddRawDataReference(.JHeatExch.HeatRateRawDataFileName, .Number, ScenarioMgr.CurrentNumber, 1)
                         If Index = 0 Then

@@ -316,7 +316,7 @@ Partial Friend Class CopyDataFromPipeJct_Form
             Case formusageEnum.formusagePipeParent
             Case formusageEnum.formusageJct, formusageEnum.formusageJctParent
                 With GRD_SpecificPipeChanges
-                    If JctObj(0).JctType = 17 Then
+                    If JctObj(0).JctType = JunctionTypeEnum.PUMP Then
                         ' Only junctions with JctType 17 react here. The new check state of the
                         ' edited cell is passed to JPump.SetGlobalEditGridDependents along with
                         ' its row and column.

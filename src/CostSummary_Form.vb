@@ -1066,7 +1066,7 @@ Friend Class CostSummary_Form
                 For Num = 1 To MaxJctIndex
                     JctIndex = JctIndexes(Num)
 
-                    If JctObj(JctIndex).JctType = 17 Then
+                    If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
                         With JctObj(JctIndex).JPump
                             For JNdx = 1 To .NumConstraints
                                 ConstraintKey = PumpBlock & ToSTR(PumpConstraints.GetConstraintSetIndex(.ConstraintName(JNdx)))
@@ -1099,7 +1099,7 @@ Friend Class CostSummary_Form
                 For Num = 1 To MaxJctIndex
                     JctIndex = JctIndexes(Num)
 
-                    If JctObj(JctIndex).JctType = 9 Then
+                    If JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                         With JctObj(JctIndex).JControlValve
                             For JNdx = 1 To .NumConstraints
                                 ConstraintKey = CVBlock & ToSTR(CVConstraints.GetConstraintSetIndex(.ConstraintName(JNdx)))
@@ -1135,7 +1135,7 @@ Friend Class CostSummary_Form
                     With JctObj(JctIndex).SpecificJunctionType
                         ' Pumps (17) and control valves (9) are listed in their own sections, so
                         ' they are left out of the general junction section.
-                        If .JctHasConstraints And Not JctObj(JctIndex).JctType = 17 And Not JctObj(JctIndex).JctType = 9 Then
+                        If .JctHasConstraints And Not JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP And Not JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
 
                             For JNdx = 1 To .NumConstraints
                                 ConstraintKey = JctBlock & ToSTR(JctConstraints.GetConstraintSetIndex(.ConstraintName(JNdx)))

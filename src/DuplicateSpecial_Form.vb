@@ -269,9 +269,9 @@ Friend Class DuplicateSpecial_Form
                 If Not OptimizationData.DependentDesignJctMgr.BaseJctRecordExists(JctObj(JctIndex).SourceJctNumber) Then OptimizationData.DependentDesignJctMgr.AddBaseJct(JctObj(JctIndex).SourceJctNumber)
                 OptimizationData.DependentDesignJctMgr.AddDDCJct(JctObj(JctIndex).SourceJctNumber, JctIndex)
 
-                If JctObj(JctIndex).JctType = 17 Then
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
                     .OptimizeFlag = optlevelEnum.optlevelDependentDesignCase
-                ElseIf JctObj(JctIndex).JctType = 9 Then
+                ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                     .OptimizeFlag = optlevelEnum.optlevelDependentDesignCase
                 Else
                     .OptimizeFlag = optlevelEnum.optlevelDependentDesignCase

@@ -318,7 +318,7 @@ Partial Friend Class ExcelExportManager
                             ' For a JctType 27 valve, the label gets the pipe number in brackets.
                             ' The sign of the export item's own tag (not this row's tag) picks
                             ' PipeNumber(3) when negative and PipeNumber(2) otherwise.
-                            If JctObj(Index).JctType = 27 Then
+                            If JctObj(Index).JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
                                 If .ObjectTag < 0 Then
                                     TempStr = " " & AddBrackets("P" & ToSTR(System.Math.Abs(JctObj(Index).PipeNumber(3))), False)
                                 Else
@@ -696,7 +696,7 @@ Partial Friend Class ExcelExportManager
                                 Dim TempStr As String
                                 ' This uses the same valve suffix rule as the row label: the sign
                                 ' of the export item's tag picks the pipe number.
-                                If ExportItem.SourceObjectType = objtypesEnum.objtypeValveSummary And JctObj(Index).JctType = 27 Then
+                                If ExportItem.SourceObjectType = objtypesEnum.objtypeValveSummary And JctObj(Index).JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
                                     If .ObjectTag < 0 Then
                                         TempStr = " " & AddBrackets("P" & ToSTR(System.Math.Abs(JctObj(Index).PipeNumber(3))), False)
                                     Else

@@ -124,13 +124,13 @@ Public Class General_GridInfo_Form
             Dim HasDownstreamElev As Boolean = False
             ' For JctType 2 the elevation test uses JTank.DepthUnits; every other type uses
             ' ElevationUnits. Both ends must pass before the grid is built.
-            If JctObj(PipeObj(WorkingPipeIndex).UpstreamJctIndex).JctType = 2 Then
+            If JctObj(PipeObj(WorkingPipeIndex).UpstreamJctIndex).JctType = JunctionTypeEnum.TANK Then
                 If UnitsExist(JctObj(PipeObj(WorkingPipeIndex).UpstreamJctIndex).JTank.DepthUnits) Then HasUpstreamElev = True
             Else
                 If UnitsExist(JctObj(PipeObj(WorkingPipeIndex).UpstreamJctIndex).ElevationUnits) Then HasUpstreamElev = True
             End If
 
-            If JctObj(PipeObj(WorkingPipeIndex).DownstreamJctIndex).JctType = 2 Then
+            If JctObj(PipeObj(WorkingPipeIndex).DownstreamJctIndex).JctType = JunctionTypeEnum.TANK Then
                 If UnitsExist(JctObj(PipeObj(WorkingPipeIndex).DownstreamJctIndex).JTank.DepthUnits) Then HasDownstreamElev = True
             Else
                 If UnitsExist(JctObj(PipeObj(WorkingPipeIndex).DownstreamJctIndex).ElevationUnits) Then HasDownstreamElev = True

@@ -428,7 +428,7 @@ NextPipeIndex:
                             Case Optimization_Mod.DesignRequirementTypeEnum.DesReqsPmps
                                 ' For pump requirements, only junctions with JctType 17 are
                                 ' checked.
-                                If JctObj(JctIndex).JctType = 17 Then
+                                If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
                                     If JctObj(JctIndex).SpecificJunctionType.FindConstraint(DRMgr.ConstraintSet(SetNum).SetName) Then
                                         'Add constraint required info
                                         Dim raValue As Double, rnVarID As Integer
@@ -445,7 +445,7 @@ NextPipeIndex:
                                 ' For this type the value is calculated for every junction with
                                 ' JctType 9. It is added only when the junction carries the set,
                                 ' so the entries match the other branches.
-                                If JctObj(JctIndex).JctType = 9 Then
+                                If JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                                     Dim raValue As Double, rnVarID As Integer
 
                                     CalcConstraintValue_Arrow(ConstraintType, JctIndex, SpecPhysQty, SpecPhysQtyUnitText, False, ConstraintUnitType, SpecPhysQtyUnitText, raValue, rnVarID, False, True)

@@ -63,20 +63,20 @@ Partial Friend Module Graphics
                 ' types. Any other junction type skips the combination.
                 Select Case ParamGroup
                     Case ComponentData.OutputParamGroupEnum.paramGroupPmpSmry, ComponentData.OutputParamGroupEnum.paramGroupPmpTransient
-                        If Not (GlobalDeclarations.JctObj(JctIndex).JctType = 17) Then
+                        If Not (GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP) Then
                             Continue For
                         End If
                     Case ComponentData.OutputParamGroupEnum.paramGroupValveSmry, ComponentData.OutputParamGroupEnum.paramGroupValveTransient
-                        If GlobalDeclarations.JctObj(JctIndex).JctType = 8 Or GlobalDeclarations.JctObj(JctIndex).JctType = 10 Or GlobalDeclarations.JctObj(JctIndex).JctType = 9 Or GlobalDeclarations.JctObj(JctIndex).JctType = 21 Or GlobalDeclarations.JctObj(JctIndex).JctType = 27 Or GlobalDeclarations.JctObj(JctIndex).JctType = 25 Then
+                        If GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.VALVE Or GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.CHECK_VALVE Or GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Or GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE Or GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.THREE_WAY_VALVE Or GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.AIR_VALVE Then
                         Else
                             Continue For
                         End If
                     Case ComponentData.OutputParamGroupEnum.paramGroupHexSmry, ComponentData.OutputParamGroupEnum.paramGroupHexTransient
-                        If Not (GlobalDeclarations.JctObj(JctIndex).JctType = 15) Then
+                        If Not (GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.HEAT_EXCH) Then
                             Continue For
                         End If
                     Case ComponentData.OutputParamGroupEnum.paramGroupTankSmry, ComponentData.OutputParamGroupEnum.paramGroupTankTransient
-                        If Not (GlobalDeclarations.JctObj(JctIndex).JctType = 2) Then
+                        If Not (GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.TANK) Then
                             Continue For
                         End If
                 End Select
@@ -472,7 +472,7 @@ Partial Friend Module Graphics
                     End If
                 Case ComponentData.OutputParamGroupEnum.paramGroupPmpDR
                     ' Pump requirements apply only to junction type 17.
-                    If GlobalDeclarations.JctObj(ObjIndex).JctType = 17 Then
+                    If GlobalDeclarations.JctObj(ObjIndex).JctType = JunctionTypeEnum.PUMP Then
                         If GlobalDeclarations.JctObj(ObjIndex).SpecificJunctionType.FindConstraint(DRMgr.ConstraintSet(iDR).SetName) Then
                             Optimization_Mod.CalcConstraintValue_Arrow(ConstraintType, ObjIndex, ConstraintValue, ConstraintUnits, False, UnitType, ConstraintUnits, CalcValue, CalcFlag, False, True)
                             Dim DisplayUnits As String = ConstraintUnits
@@ -485,7 +485,7 @@ Partial Friend Module Graphics
                 Case ComponentData.OutputParamGroupEnum.paramGroupVlvDR
                     ' For junction type 9, the value is calculated before checking whether the set
                     ' applies. It is returned only when the set is found.
-                    If GlobalDeclarations.JctObj(ObjIndex).JctType = 9 Then
+                    If GlobalDeclarations.JctObj(ObjIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                         Optimization_Mod.CalcConstraintValue_Arrow(ConstraintType, ObjIndex, ConstraintValue, ConstraintUnits, False, UnitType, ConstraintUnits, CalcValue, CalcFlag, False, True)
                         Dim DisplayUnits As String = ConstraintUnits
                         If CommonStrings.UnitsExist(ConstraintUnits) Then

@@ -28,7 +28,7 @@ Partial Module Graphics
         ' Junction indices run from 1 to MaxJctIndex. Only type 7 junctions have their JTeeWye
         ' examined.
         For i = 1 To MaxJctIndex
-            If JctObj(i).JctType = 7 Then
+            If JctObj(i).JctType = JunctionTypeEnum.TEE_AND_WYE Then
                 ' AutoArrange and SyncArrange are both treated as automatic arrangement throughout
                 ' this check.
                 If JctObj(i).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange Or JctObj(i).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.SyncArrange Then
@@ -42,7 +42,7 @@ Partial Module Graphics
                         Msg = "At least one Detailed Tee/Wye junction is set to automatically arrange, but this setting is no longer available in Isometric Drawing Mode. All Tee/Wyes using this setting will be changed to User-Specified arrangement."
                         Common_Mod.ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
                         For j = 1 To MaxJctIndex
-                            If JctObj(j).JctType = 7 Then
+                            If JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE Then
                                 If JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange Or JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.SyncArrange Then
                                     JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.UserArrange
                                 End If
@@ -85,7 +85,7 @@ Partial Module Graphics
                                         ' this point.
                                         Application.DoEvents()
                                     End If
-                                    If JctObj(j).JctType = 7 Then
+                                    If JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE Then
                                         If JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange Or JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.SyncArrange Then
                                             ' Every auto tee from i onward becomes SyncArrange.
                                             ' Only the ones that still mismatch are re-arranged.
@@ -114,7 +114,7 @@ Partial Module Graphics
                                 ' pipe layout. Matching AutoArrange tees are promoted to
                                 ' SyncArrange. Matching SyncArrange tees are left as they are.
                                 For j = i To MaxJctIndex
-                                    If JctObj(j).JctType = 7 Then
+                                    If JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE Then
                                         If (JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange Or JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.SyncArrange) AndAlso Not DoesJctTeeWyeOrientationMatchWorkspace(j, False) Then
                                             JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.UserArrange
                                         ElseIf JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange Then

@@ -247,7 +247,7 @@ Partial Friend Class HeatExchanger
                 ' VB And evaluates both sides, which is fine here because the index has already
                 ' been checked to be positive. The partner is changed only if it is junction type
                 ' 15 and this exchanger has a parent junction.
-                If JctObj(LinkThermalToHexIndex).JctType = 15 And ParentJctIndex > 0 Then
+                If JctObj(LinkThermalToHexIndex).JctType = JunctionTypeEnum.HEAT_EXCH And ParentJctIndex > 0 Then
                     ' -1 is the unlinked value, which the positive-tag test at the top of this
                     ' routine treats as no partner.
                     JctObj(LinkThermalToHexIndex).JHeatExch.LinkThermalToHexNumber = -1

@@ -389,7 +389,7 @@ errHandler:
         For i = 1 To MaxJctIndex
 
             ' JctType 7 is the Detailed Tee/Wye junction named in the message below.
-            If JctObj(i).JctType = 7 Then
+            If JctObj(i).JctType = JunctionTypeEnum.TEE_AND_WYE Then
 
                 If JctObj(i).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange _
                             Or JctObj(i).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.SyncArrange Then
@@ -404,7 +404,7 @@ errHandler:
                         ' change all tees with auto arrange to user specified
                         For j As Integer = 1 To MaxJctIndex
 
-                            If JctObj(j).JctType = 7 Then
+                            If JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE Then
 
                                 If JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.AutoArrange _
                                         Or JctObj(j).JTeeWye.DiagramArrangementMode = TeeWye.arrangementMode.SyncArrange Then
@@ -576,7 +576,7 @@ errHandler:
 
             nJct = SelectedObjs.GetSelectedJct(i)
 
-            If Not JctObj(nJct).JctType = 7 Then
+            If Not JctObj(nJct).JctType = JunctionTypeEnum.TEE_AND_WYE Then
                 Msg = "Tee junction not selected as Junction J" & ToSTR(JctObj(nJct).Number)
                 ' Restores the normal cursor while the message is up, then puts the wait cursor
                 ' back for the remaining junctions.

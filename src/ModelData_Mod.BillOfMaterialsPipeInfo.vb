@@ -452,7 +452,7 @@ Partial Module ModelData_Mod
         For K = 1 To MaxJctIndex
             ' Only junctions with JctType 1 are listed. They are ordered by number of connected
             ' pipes, largest first.
-            If JctObj(K).JctType = 1 Then
+            If JctObj(K).JctType = JunctionTypeEnum.BRANCH Then
                 J = J + 1
                 List(J) = JctObj(K).NumberOfPipes
                 Temp_S(J) = CommonStrings.ToSTR(JctObj(K).NumberOfPipes) & " pipe branch"

@@ -372,7 +372,7 @@ Friend Class RawDataSetMgr
                                     GlobalDeclarations.JctObj(ObjTagIndex).RawDataFileName = NewRefKey
                                     ' Update pump station configurations.
                                 Case 7
-                                    If GlobalDeclarations.JctObj(ObjTagIndex).JctType = 17 Then
+                                    If GlobalDeclarations.JctObj(ObjTagIndex).JctType = JunctionTypeEnum.PUMP Then
                                         ' Update configurations for each pump station.
                                         PumpConfiguration = GlobalDeclarations.JctObj(ObjTagIndex).GetRawDataConfigIndex(OldRefKey)
                                         If PumpConfiguration > 0 Then

@@ -439,7 +439,7 @@ Friend Class Renumber_Form
                     ' For these junction types the pipe end labels are also written directly. The
                     ' sign of each PipeNumber entry picks the end: positive sets the downstream
                     ' label, negative sets the upstream label.
-                    If (JctObj(JctIndex).JctType = 7 Or JctObj(JctIndex).JctType = 27) Then
+                    If (JctObj(JctIndex).JctType = JunctionTypeEnum.TEE_AND_WYE Or JctObj(JctIndex).JctType = JunctionTypeEnum.THREE_WAY_VALVE) Then
                         For i = 1 To 3
                             ' TempJctIndex holds a signed pipe tag here, not a junction index.
                             TempJctIndex = JctObj(JctIndex).PipeNumber(i)

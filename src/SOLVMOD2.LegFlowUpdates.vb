@@ -374,7 +374,7 @@ NextLeg6:
                 Select Case .ChokeStatus
 
                     Case ChokeParams.UNCHOKED, ChokeParams.SET_FLOW_EXCEEDS_CHOKED_FLOW
-                        If JctObj(JctIndexDown).JctType = 4 Then
+                        If JctObj(JctIndexDown).JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
                             If Not IsSourceJctStagnation(JctIndexDown) Then
                                 FluidPhase = Po_From_Ho_P(JctIndexDown, Leg)
                                 If FatalSolverErrorExists() Then
@@ -408,7 +408,7 @@ NextLeg6:
                         End If
 
                     Case ChokeParams.CHOKED_REGULAR
-                        If JctObj(JctIndexDown).JctType = 4 Then
+                        If JctObj(JctIndexDown).JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
                             If Not IsSourceJctStagnation(JctIndexDown) Then
                                 FluidPhase = Po_From_Ho_P(JctIndexDown, Leg)
                                 If FatalSolverErrorExists() Then
@@ -503,7 +503,7 @@ NextLeg6:
                         PipeIndex = .LastPipeIndex(False)   ' pipe upstream of src jct
                     End If
                     SrcEndptIndex = FindPipeEndpoint(PipeIndex, SrcJctIndex)
-                    If JctObj(SrcJctIndex).JctType = 3 Then
+                    If JctObj(SrcJctIndex).JctType = JunctionTypeEnum.FLOW_KNOWN Then
                         JctObj(SrcJctIndex).OutputTemperatureStag = TStag(PipeIndex, Temperature_InFlowPipe(SrcJctIndex), PipeObj(PipeIndex).OutputPressureStatic(SrcEndptIndex), PipeObj(PipeIndex).OutputMachNumber(SrcEndptIndex), PipeObj(PipeIndex).OutputGamma(SrcEndptIndex), PipeObj(PipeIndex).OutputRg(SrcEndptIndex), -1)
                     ElseIf JctIsPSV(SrcJctIndex) And JctObj(SrcJctIndex).GetJctState = jctstatusEnum.jctstatusOpen Then
                         PipeIndex = JctObj(SrcJctIndex).PipeIndex(1)

@@ -131,7 +131,7 @@ Partial Module SOLVMOD2
                     If (JctObj(JctIndex).SpecialCondition = 1) Then
                         JctClosesLeg = True
                         Exit For
-                    ElseIf JctObj(JctIndex).JctType = 21 Then
+                    ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE Then
                         If JctObj(JctIndex).JReliefValve.ValveType = 1 And JctObj(JctIndex).SpecialCondition = 0 Then
                             JctClosesLeg = True
                             Exit For

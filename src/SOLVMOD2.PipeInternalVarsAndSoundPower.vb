@@ -289,11 +289,11 @@ Partial Module SOLVMOD2
                 Dim fluidName As String = ""
 
                 ' Only junction types 3, 4 and 2 supply a fluid name; the rest are skipped.
-                If JctObj(jctIndex).JctType = 3 Then
+                If JctObj(jctIndex).JctType = JunctionTypeEnum.FLOW_KNOWN Then
                     fluidName = JctObj(jctIndex).JFlowKnown.FluidName
-                ElseIf JctObj(jctIndex).JctType = 4 Then
+                ElseIf JctObj(jctIndex).JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
                     fluidName = JctObj(jctIndex).JPresKnown.FluidName
-                ElseIf JctObj(jctIndex).JctType = 2 Then
+                ElseIf JctObj(jctIndex).JctType = JunctionTypeEnum.TANK Then
                     fluidName = JctObj(jctIndex).JTank.FluidName
                 End If
 
@@ -559,7 +559,7 @@ Partial Module SOLVMOD2
                 ' pipe marked as regular choked.
                 Dim SonicConditions As Boolean = (SolverLegObj(PipeObj(PipeIndex_Up).PipeInWhichLeg).ChokeStatus >= ChokeParams.CHOKED_REGULAR AndAlso PipeObj(PipeIndex_Up).ChokeStatus = ChokeParams.CHOKED_REGULAR)
 
-                If JctObj(JctIndex).JctType = 9 Then
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                     Call CheckSonicChokingControlValve(JctIndex, SonicConditions)
                 End If
 

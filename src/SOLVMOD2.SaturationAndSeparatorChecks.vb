@@ -281,7 +281,7 @@ Partial Module SOLVMOD2
         Dim Species As Integer, GasIndex As Integer
         '
         For JunctionIndex = 1 To MaxJctIndex
-            If (JctObj(JunctionIndex).JctType = 26) Then 'Separator
+            If (JctObj(JunctionIndex).JctType = JunctionTypeEnum.SEPARATOR_JCT) Then 'Separator
 
                 ' Only the first pipe attached to the separator supplies the flow that the
                 ' requested species rates are tested against.
@@ -353,7 +353,7 @@ Partial Module SOLVMOD2
     Private Sub CheckSonicChokingControlValve(ByVal JctIndex As Integer, ByRef SonicFlag As Boolean)
         Try
             ' Junctions of any other type leave SonicFlag unchanged.
-            If (JctObj(JctIndex).JctType = 9) Then 'Control valve
+            If (JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE) Then 'Control valve
                 '
                 '             First get lossup for valve, or lossdown if lossup is negative
                 '

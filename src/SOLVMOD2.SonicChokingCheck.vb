@@ -117,7 +117,7 @@ Partial Module SOLVMOD2
             JctTypeSonicChoke(j) = False
             ' Only junctions with more than one open leg are considered, and a choked spray or
             ' relief valve there sets the flag.
-            If GlobalDeclarations.JctObj(j).JctType = 16 And GlobalDeclarations.JctObj(j).NumOpenLegsAtJct > 1 Then
+            If GlobalDeclarations.JctObj(j).JctType = JunctionTypeEnum.SPRAY And GlobalDeclarations.JctObj(j).NumOpenLegsAtJct > 1 Then
                 JctTypeSonicChoke(j) = GlobalDeclarations.JctObj(j).JSpray.IsChoked
                 If JctTypeSonicChoke(j) = True Then SonicChoke = True
             End If
@@ -126,7 +126,7 @@ Partial Module SOLVMOD2
                 JctTypeSonicChoke(j) = GlobalDeclarations.JctObj(j).JReliefValve.IsChoked
                 If JctTypeSonicChoke(j) = True Then SonicChoke = True
             End If
-            If GlobalDeclarations.JctObj(j).JctType = 4 Then
+            If GlobalDeclarations.JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
                 If GlobalDeclarations.JctObj(j).JPresKnown.K_Out(1) <> 0 Then
                     'Check for sonic choking where static pressure is known.
                     If GlobalDeclarations.JctObj(j).JPresKnown.StaticKChoked Then
@@ -142,7 +142,7 @@ Partial Module SOLVMOD2
                 End If
             End If
 
-            If GlobalDeclarations.JctObj(j).JctType = 9 Then
+            If GlobalDeclarations.JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                 Dim ChokeState As Boolean = False
                 CheckSonicChokingControlValve(j, ChokeState)
                 If ChokeState Then

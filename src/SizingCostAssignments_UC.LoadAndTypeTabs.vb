@@ -223,7 +223,7 @@ Partial Class SizingCostAssignments_UC
                     ' the tab appear.
                     For i As Integer = 1 To JctObj.Length - 1
                         If JctObj(i) IsNot Nothing Then
-                            If Not JctObj(i).JctType = 17 And Not JctObj(i).JctType = 9 Then Return True
+                            If Not JctObj(i).JctType = JunctionTypeEnum.PUMP And Not JctObj(i).JctType = JunctionTypeEnum.CONTROL_VALVE Then Return True
                         End If
                     Next
                 End If

@@ -251,8 +251,8 @@ Friend Class SizingDependentDesignCase_UC
                 If GlobalDeclarations.JctObj.Length > 1 Then
                     For i As Integer = 1 To (GlobalDeclarations.JctObj.Length - 1)
                         If GlobalDeclarations.JctObj(i) IsNot Nothing Then
-                            If (GlobalDeclarations.JctObj(i).JctType <> 17) And
-                            (GlobalDeclarations.JctObj(i).JctType <> 9) Then Return True
+                            If (GlobalDeclarations.JctObj(i).JctType <> JunctionTypeEnum.PUMP) And
+                            (GlobalDeclarations.JctObj(i).JctType <> JunctionTypeEnum.CONTROL_VALVE) Then Return True
                         End If
                     Next
                 End If

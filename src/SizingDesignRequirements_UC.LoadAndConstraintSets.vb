@@ -201,7 +201,7 @@ Partial Friend Class SizingDesignRequirements_UC
                             ' General junctions are every junction whose type is neither 17 nor 9.
                             ' Those two types are the ones claimed by the compressor/fan and
                             ' control valve tabs. Index 0 is skipped and null slots are ignored.
-                            If Not (JctObj(j).JctType = 17) And Not (JctObj(j).JctType = 9) Then Return True
+                            If Not (JctObj(j).JctType = JunctionTypeEnum.PUMP) And Not (JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE) Then Return True
                         End If
                     Next
                 End If

@@ -80,7 +80,7 @@ Partial Module SolveMod
 			With SolverLegObj(NewLegIndex)
 				.AddJct(JctObj(StartJctIndex).Number, StartJctIndex, 0)
 				JctDone(StartJctIndex) = True
-				If (JctObj(StartJctIndex).JctType = 17 And Pump_Mod.PumpCtrlState(StartJctIndex) <= 3) Then .IsAPumpInLeg = True
+				If (JctObj(StartJctIndex).JctType = JunctionTypeEnum.PUMP And Pump_Mod.PumpCtrlState(StartJctIndex) <= 3) Then .IsAPumpInLeg = True
 			End With
 		End If
 
@@ -279,7 +279,7 @@ Partial Module SolveMod
 		For JctCoefInd = 1 To GlobalDeclarations.MaxJctIndex
 			JctIndex = SolveMod.JctIndexFromRow(JctCoefInd)
 			' Only junctions with no solver special condition are checked, in grid row order.
-			If (GlobalDeclarations.JctObj(JctIndex).JctType = 10) And (GlobalDeclarations.JctObj(JctIndex).SpecialConditionSolver = JunctionCommon.specialConditionPipeSolverEnum.SCSNone) Then
+			If (GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.CHECK_VALVE) And (GlobalDeclarations.JctObj(JctIndex).SpecialConditionSolver = JunctionCommon.specialConditionPipeSolverEnum.SCSNone) Then
 				PipeIndex = GlobalDeclarations.JctObj(JctIndex).PipeIndex(1)
 				If (PipeIndex > 0) Then
 					' The check uses the first connected pipe only and is skipped when that index
@@ -290,7 +290,7 @@ Partial Module SolveMod
 						GlobalDeclarations.MessageManager.addMessage(MessageMgr.messageTypeEnum.ChkValveNegPressure, StrLst, GlobalDeclarations.JctObj(JctIndex).Number, False)
 					End If
 				End If
-			ElseIf (GlobalDeclarations.JctObj(JctIndex).JctType = 21) And (GlobalDeclarations.JctObj(JctIndex).SpecialConditionSolver = JunctionCommon.specialConditionPipeSolverEnum.SCSNone) Then
+			ElseIf (GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE) And (GlobalDeclarations.JctObj(JctIndex).SpecialConditionSolver = JunctionCommon.specialConditionPipeSolverEnum.SCSNone) Then
 				PipeIndex = GlobalDeclarations.JctObj(JctIndex).PipeIndex(1)
 				If (PipeIndex > 0) Then
 					' A warning is raised when stagnation pressure at index 2 of the first pipe
@@ -301,7 +301,7 @@ Partial Module SolveMod
 						GlobalDeclarations.MessageManager.addMessage(MessageMgr.messageTypeEnum.ReliefValveUpstreamPressureAboveCracking, StrLst, GlobalDeclarations.JctObj(JctIndex).Number, False)
 					End If
 				End If
-			ElseIf (GlobalDeclarations.JctObj(JctIndex).JctType = 9) And (GlobalDeclarations.JctObj(JctIndex).SpecialConditionSolver = JunctionCommon.specialConditionPipeSolverEnum.SCSNone) Then
+			ElseIf (GlobalDeclarations.JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE) And (GlobalDeclarations.JctObj(JctIndex).SpecialConditionSolver = JunctionCommon.specialConditionPipeSolverEnum.SCSNone) Then
 				' Fixed control valves of type CVFIXED_D are not checked.
 				If (Not (GlobalDeclarations.JctObj(JctIndex).JControlValve.ValveType = ControlValve.CtrlValveType.CVFIXED_D)) Then
 					Dim DPUnknown As Single = DP_Jct(JctIndex)

@@ -168,7 +168,7 @@ Partial Module SolveMod
 
         ' Only junction type 15 is evaluated. Every other type returns 0, as do junctions with
         ' special condition 1 or a non-empty JctClosedBy.
-        If JctObj(JctIndex).JctType = 15 Then
+        If JctObj(JctIndex).JctType = JunctionTypeEnum.HEAT_EXCH Then
             If JctObj(JctIndex).SpecialCondition <> 1 AndAlso String.IsNullOrEmpty(JctObj(JctIndex).JctClosedBy) Then
 
                 Dim HotIn, HotOut, ColdIn, ColdOut As Single

@@ -695,7 +695,7 @@ L0:
 	''' </summary>
 	Private Function IsKnownFlow(ByRef JctIndex As Integer) As Boolean
 		IsKnownFlow = False
-        If JctObj(JctIndex).JctType = 3 Or JctObj(JctIndex).JctType = 11 Or JctIsFlowPump(JctIndex) = True Then
+        If JctObj(JctIndex).JctType = JunctionTypeEnum.FLOW_KNOWN Or JctObj(JctIndex).JctType = JunctionTypeEnum.DEAD_END Or JctIsFlowPump(JctIndex) = True Then
             IsKnownFlow = True
         ElseIf IsDeadEndType(JctIndex) Then
             IsKnownFlow = True

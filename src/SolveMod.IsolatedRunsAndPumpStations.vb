@@ -546,7 +546,7 @@ Partial Module SolveMod
           If CurrentJctIndex = 0 Then Continue For
           ' Type 17 junctions are collected as pumps together with their group sequence.
           ' JctDoneStatus is reset for every junction either way.
-          If JctObj(CurrentJctIndex).JctType = 17 Then
+          If JctObj(CurrentJctIndex).JctType = JunctionTypeEnum.PUMP Then
             PumpJctIndicesList.Add(CurrentJctIndex)
             PumpJctGPSSeq.Add(sc)
             JctObj(CurrentJctIndex).JctDoneStatus = False

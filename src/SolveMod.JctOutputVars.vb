@@ -224,7 +224,7 @@ Partial Module SolveMod
                     If JctIndex > 0 Then
                         ' Type 17 with SpecialConditionSolver = 2 has no velocity head, so it
                         ' reports 0 rather than the computed drop.
-                        If (JctObj(JctIndex).JctType = 17 AndAlso JctObj(JctIndex).SpecialConditionSolver = 2) Then
+                        If (JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(JctIndex).SpecialConditionSolver = 2) Then
                             TempPress = 0
                         Else
                             TempPress = DPStatic_Jct(JctIndex)
@@ -254,7 +254,7 @@ Partial Module SolveMod
                     Call GetJctIndexOrValueFromOutFile(Index, x, OutType, TimeStep, UseOutputFile, JctIndex, TempNumber)
 
                     If JctIndex > 0 Then
-                        If (JctObj(JctIndex).JctType = 17 AndAlso JctObj(JctIndex).SpecialConditionSolver = 2) Then
+                        If (JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(JctIndex).SpecialConditionSolver = 2) Then
                             TempPress = 0                'No dynamic pressure at vert sep
                         Else
                             TempPress = DP_Jct(JctIndex)
@@ -894,10 +894,10 @@ Partial Module SolveMod
                         TempArray(x) = FinalKFactor(JctIndex, False)
                         ' For types 9 and 28 a negative K is not reported; it becomes flag 3. A
                         ' type 17 pump of category 4 is also flagged 3.
-                        If (TempArray(x) < 0.0# AndAlso (JctObj(JctIndex).JctType = 9 Or JctObj(JctIndex).JctType = 28)) Then
+                        If (TempArray(x) < 0.0# AndAlso (JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Or JctObj(JctIndex).JctType = JunctionTypeEnum.WEIR)) Then
                             TempArray(x) = GetSpecialOutputFlags(3, False)
                         Else
-                            If (JctObj(JctIndex).JctType = 17 AndAlso JctObj(JctIndex).JPump.PumpCategory = 4) Then
+                            If (JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(JctIndex).JPump.PumpCategory = 4) Then
                                 TempArray(x) = GetSpecialOutputFlags(3, False)
                             End If
                         End If
@@ -1486,9 +1486,9 @@ Partial Module SolveMod
 
                         ' Type 9 gets flag 3. Type 8 with LossType 10 and type 6 with ElbowType 5
                         ' report their stored equivalent length directly.
-                        If JctObj(JctIndex).JctType = 9 Then
+                        If JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf JctObj(JctIndex).JctType = 8 Then
+                        ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.VALVE Then
                             If JctObj(JctIndex).JValve.LossType = 10 Then
                                 TempArray(x) = JctObj(JctIndex).JValve.EquivLengthSolver * ConvertFactor
                             Else
@@ -1511,7 +1511,7 @@ Partial Module SolveMod
                                 End With
                             End If
 
-                        ElseIf JctObj(JctIndex).JctType = 6 Then
+                        ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.ELBOW Then
                             If JctObj(JctIndex).JElbow.ElbowType = 5 Then
                                 TempArray(x) = JctObj(JctIndex).JElbow.EquivLengthSolver * ConvertFactor
                             ElseIf JctObj(JctIndex).JElbow.ElbowType = 4 Then

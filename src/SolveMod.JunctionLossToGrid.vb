@@ -357,12 +357,12 @@ Partial Module SolveMod
 
 					' Types 9 (unless inadequate) and 17 always take the stagnation difference as
 					' the inlet drop. This overrides the choked and K-based values above.
-					If JctObj(UpIdx).JctType = 9 And (JctObj(UpIdx).GetJctState <> jctstatusEnum.jctstatusInadequate) Then
+					If JctObj(UpIdx).JctType = JunctionTypeEnum.CONTROL_VALVE And (JctObj(UpIdx).GetJctState <> jctstatusEnum.jctstatusInadequate) Then
 						' for a backflow preventer the first pipe is really pipe(2)
 						' so there should be no pressure drop across pipe(1)
 						DP_In(PipeIdx) = JctObj(UpIdx).OutputPressureStag - PipeObj(PipeIdx).OutputPressureStag(1)
 					Else
-						If JctObj(UpIdx).JctType = 17 Then
+						If JctObj(UpIdx).JctType = JunctionTypeEnum.PUMP Then
 							DP_In(PipeIdx) = JctObj(UpIdx).OutputPressureStag - PipeObj(PipeIdx).OutputPressureStag(1)
 						End If
 					End If

@@ -40,13 +40,13 @@ Partial Module SolveMod
         Do
             PrevJctIndex = JctIndex
             JctIndex = PipeObj(pipeindex).GetOtherJctIndex(JctIndex)
-            If JctObj(PrevJctIndex).JctType = 9 And JctObj(PrevJctIndex).GetJctState = IOFlowModule.jctstatusEnum.jctstatusClosed Then Exit Do 'check if the junction is a relief plate , don`t want to set the pressure any further up, exit do
-            If JctObj(PrevJctIndex).JctType = 10 And JctObj(PrevJctIndex).GetJctState = IOFlowModule.jctstatusEnum.jctstatusClosed Then Exit Do
-            If JctObj(PrevJctIndex).JctType = 21 And JctObj(PrevJctIndex).GetJctState = IOFlowModule.jctstatusEnum.jctstatusClosed Then
+            If JctObj(PrevJctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE And JctObj(PrevJctIndex).GetJctState = IOFlowModule.jctstatusEnum.jctstatusClosed Then Exit Do 'check if the junction is a relief plate , don`t want to set the pressure any further up, exit do
+            If JctObj(PrevJctIndex).JctType = JunctionTypeEnum.CHECK_VALVE And JctObj(PrevJctIndex).GetJctState = IOFlowModule.jctstatusEnum.jctstatusClosed Then Exit Do
+            If JctObj(PrevJctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE And JctObj(PrevJctIndex).GetJctState = IOFlowModule.jctstatusEnum.jctstatusClosed Then
                 Select Case JctObj(PrevJctIndex).JReliefValve.ValveType
                     Case 1, 2, 4 : Exit Do
                 End Select
-            ElseIf JctObj(PrevJctIndex).JctType = 17 And JctObj(PrevJctIndex).SpecialConditionSolver = 1 Then
+            ElseIf JctObj(PrevJctIndex).JctType = JunctionTypeEnum.PUMP And JctObj(PrevJctIndex).SpecialConditionSolver = 1 Then
                 Exit Do
             End If
             Select Case JctObj(PrevJctIndex).JctType
@@ -157,7 +157,7 @@ Partial Module SolveMod
                 End If
             ElseIf IsKnownPressure(JctIndex) = False Then
                 TransferJctResultsToPipe(PrevJctIndex, pipeindex, DP, True, False)
-                If JctObj(JctIndex).JctType = 27 And SolverLegObj(Leg).LegType = SolverLegObject.legtypeEnum.legtypeClosed Then
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.THREE_WAY_VALVE And SolverLegObj(Leg).LegType = SolverLegObject.legtypeEnum.legtypeClosed Then
                     'ignore solution
                 ElseIf LegEnd = 2 And JctIndex = LastTankJctIndex Then
                     If JctObj(JctIndex).SolutionStatus = 9 Then

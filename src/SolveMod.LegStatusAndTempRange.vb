@@ -222,7 +222,7 @@ Partial Module SolveMod
                     ' -1 is True. Each junction type below may clear it to stop closure at
                     ' that junction; types not listed keep -1 and are closed through.
                     Save = -1
-                    If JctObj(JctIndex).JctType = 1 Then
+                    If JctObj(JctIndex).JctType = JunctionTypeEnum.BRANCH Then
                         'see if can be closed by user at this Jct
                         'Apply to all continuers
                         OccupiedPipes = 0
@@ -270,23 +270,23 @@ Partial Module SolveMod
                             BuildClosedByTags(JctIndex, LegIndex, DynamicClosedByTag, NumPipesWithJct)
                         End If
 
-                    ElseIf JctObj(JctIndex).JctType = 4 Then
+                    ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
                         'pass through
                         If JctObj(JctIndex).NumberOfPipes > 1 Then
                             Save = 0
                         End If
-                    ElseIf JctObj(JctIndex).JctType = 2 Then
+                    ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.TANK Then
                         'pass through
                         If JctObj(JctIndex).NumberOfPipes > 1 Then
                             Save = 0
                         End If
-                    ElseIf JctObj(JctIndex).JctType = 24 Then
+                    ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.SURGE_TANK Then
                         'pass through PRESSURE REFERENCE
                         If JctObj(JctIndex).IsReferencePressure And JctObj(JctIndex).NumberOfPipes > 1 Then
                             Save = 0
                         End If
-                    ElseIf JctObj(JctIndex).JctType = 7 _
-                        Or JctObj(JctIndex).JctType = 27 Then
+                    ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.TEE_AND_WYE _
+                        Or JctObj(JctIndex).JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
                         'check for related pump status AND that one of remaining Pipes are closed
                         OccupiedPipes = 0
                         For NextPipeIndex = 1 To JctObj(JctIndex).NumberOfPipes
@@ -306,7 +306,7 @@ Partial Module SolveMod
                             BuildClosedByTags(JctIndex, LegIndex, DynamicClosedByTag, NumPipesWithJct)
                         End If
 
-                    ElseIf JctObj(JctIndex).JctType = 9 Then
+                    ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                         ' Status 5 stamps this leg's tag on the junction but still stops the
                         ' walk. For valve types other than 3, the walk passes only if
                         ' AlwaysControl is set or the state is Inadequate; type 3 is always
@@ -321,13 +321,13 @@ Partial Module SolveMod
                             End If
                         End If
 
-                    ElseIf JctObj(JctIndex).JctType = 10 Then
+                    ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.CHECK_VALVE Then
                         ' Never stops the walk; the tag written here is written again below.
                         If JctObj(JctIndex).ModelStatus = 5 Then
                             JctObj(JctIndex).JctClosedBy = ClosedByTagString
                         End If
 
-                    ElseIf JctObj(JctIndex).JctType = 16 Then
+                    ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.SPRAY Then
                         OccupiedPipes = 0
                         For NextPipeIndex = 1 To JctObj(JctIndex).NumberOfPipes
                             Dim AdjPipeIndex As Integer = GetNthPipeIndex(JctIndex, NextPipeIndex, False)
@@ -443,7 +443,7 @@ Partial Module SolveMod
 
             PipeStatusSet = 0 'need to know initialize
 
-            If JctObj(SolverLegObj(LegIndex).FirstJctIndex).JctType = 9 Then
+            If JctObj(SolverLegObj(LegIndex).FirstJctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                 JctIndex = SolverLegObj(LegIndex).FirstJctIndex
                 If JctIsPSV(JctIndex) Then
                     SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeDependentDirect
@@ -451,7 +451,7 @@ Partial Module SolveMod
                     SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeSetInternal
                 End If
             End If
-            If JctObj(SolverLegObj(LegIndex).LastJctIndex).JctType = 9 Then
+            If JctObj(SolverLegObj(LegIndex).LastJctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                 JctIndex = SolverLegObj(LegIndex).LastJctIndex
                 JctIndex = SolverLegObj(LegIndex).LastJctIndex
                 If JctIsPRV(JctIndex) Then
@@ -461,24 +461,24 @@ Partial Module SolveMod
                 End If
             End If
 
-            If JctObj(SolverLegObj(LegIndex).FirstJctIndex).JctType = 17 Then
+            If JctObj(SolverLegObj(LegIndex).FirstJctIndex).JctType = JunctionTypeEnum.PUMP Then
                 JctIndex = SolverLegObj(LegIndex).FirstJctIndex
                 If JctIsControlSuctionPressurePump(JctIndex) Then
                     SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeDependentDirect
                 End If
             End If
-            If JctObj(SolverLegObj(LegIndex).LastJctIndex).JctType = 17 Then
+            If JctObj(SolverLegObj(LegIndex).LastJctIndex).JctType = JunctionTypeEnum.PUMP Then
                 JctIndex = SolverLegObj(LegIndex).LastJctIndex
                 If JctIsControlDischargePressurePump(JctIndex) Then
                     SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeDependentDirect
                 End If
             End If
-            If JctObj(SolverLegObj(LegIndex).FirstJctIndex).JctType = 28 Then
+            If JctObj(SolverLegObj(LegIndex).FirstJctIndex).JctType = JunctionTypeEnum.WEIR Then
                 SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeDependent
             End If
             ' A relief valve with ValveType 1 and ValveState 0 resets the leg to Variable,
             ' even if the last junction had set a dependent or internal type.
-            If JctObj(SolverLegObj(LegIndex).FirstJctIndex).JctType = 21 Then
+            If JctObj(SolverLegObj(LegIndex).FirstJctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE Then
                 JctIndex = SolverLegObj(LegIndex).FirstJctIndex
                 If JctObj(JctIndex).JReliefValve.ValveType = 1 And
                     JctObj(JctIndex).JReliefValve.ValveState = 0 Then 'set to variable
@@ -513,7 +513,7 @@ Partial Module SolveMod
                 ' its ModelStatus is 0; type 1 when SpecialConditionSolver is also 0), a
                 ' dead-end junction, a type 3 junction that is not a reference pressure, or a
                 ' flow pump.
-                If JctObj(JctIndex).JctType = 21 _
+                If JctObj(JctIndex).JctType = JunctionTypeEnum.RELIEF_VALVE _
                    And Not SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeClosed _
                    And ReliefValveType(JctIndex) <= 2 _
                    And JctObj(JctIndex).GetJctState = jctstatusEnum.jctstatusClosed Then 'RV/PC determination
@@ -530,7 +530,7 @@ Partial Module SolveMod
                 ElseIf IsDeadEndType(JctIndex) _
                     And Not SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeClosed Then
                     SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeClosed
-                ElseIf JctObj(JctIndex).JctType = 3 _
+                ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.FLOW_KNOWN _
                     And Not JctObj(JctIndex).IsReferencePressure And Not SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeClosed Then
                     'reference pressure
                     SolverLegObj(LegIndex).LegType = SolverLegObject.legtypeEnum.legtypeSetExternal
@@ -685,9 +685,9 @@ Partial Module SolveMod
             ' Known-pressure junctions, FCVs and junction types 15, 17 and 3 are not
             ' balance-checked.
             If Not IsKnownPressure(Jct) And Not JctIsFCV(Jct) _
-              And JctObj(Jct).JctType <> 15 _
-              And JctObj(Jct).JctType <> 17 _
-              And JctObj(Jct).JctType <> 3 Then
+              And JctObj(Jct).JctType <> JunctionTypeEnum.HEAT_EXCH _
+              And JctObj(Jct).JctType <> JunctionTypeEnum.PUMP _
+              And JctObj(Jct).JctType <> JunctionTypeEnum.FLOW_KNOWN Then
 
                 TrefJct = CalcTRef(Jct)
                 TempError = 0
@@ -740,10 +740,10 @@ Partial Module SolveMod
             ' Checked only on two-pipe junctions, excluding types 17, 15 and 26, and type 1
             ' junctions that carry flow.
             If JctObj(Jct).NumberOfPipes = 2 Then
-                If JctObj(Jct).JctType <> 17 _
-                And JctObj(Jct).JctType <> 15 _
-                And (JctObj(Jct).JctType <> 1 Or JctObj(Jct).FlowJct = 0) _
-                And JctObj(Jct).JctType <> 26 Then
+                If JctObj(Jct).JctType <> JunctionTypeEnum.PUMP _
+                And JctObj(Jct).JctType <> JunctionTypeEnum.HEAT_EXCH _
+                And (JctObj(Jct).JctType <> JunctionTypeEnum.BRANCH Or JctObj(Jct).FlowJct = 0) _
+                And JctObj(Jct).JctType <> JunctionTypeEnum.SEPARATOR_JCT Then
                     If CheckSameEnthalpyInOutPipes(Jct, False) = False Then
                         StrArr = New List(Of String)
                         StrArr.Add(ToSTR(JctObj(Jct).Number))

@@ -59,7 +59,7 @@ Partial Module SolveMod
 
         'get the boundary flow at each junction
         For j = 1 To MaxJctIndex
-            If JctObj(j).JctType = 1 Then
+            If JctObj(j).JctType = JunctionTypeEnum.BRANCH Then
                 If UnitsExist(JctObj(j).JBranch.BoundaryFlowUnits) Then
                     ' Solver boundary flow is in base units. It is converted to the mass flow
                     ' column units so it can be added to the pipe flows in Dum.

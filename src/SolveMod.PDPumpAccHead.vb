@@ -83,7 +83,7 @@ Partial Module SolveMod
                     ' Get the upstream junction of the pipe
                     JctIndex = PipeObj(PipeIndex1).UpstreamJctIndex
                     ' if the upstream junction is a tank or reservoir, do not find the next pipe in the suction line
-                    Do While Not (JctObj(JctIndex).JctType = 2 OrElse JctObj(JctIndex).JctType = 4 OrElse IsSubmergedPump(JctIndex))
+                    Do While Not (JctObj(JctIndex).JctType = JunctionTypeEnum.TANK OrElse JctObj(JctIndex).JctType = JunctionTypeEnum.PRESSURE_KNOWN OrElse IsSubmergedPump(JctIndex))
                         ' Get the next pipe in the suction line(s) from the upstream junction that is not closed.  
                         '   If the upstream pipe (2nd, 3rd, ...) is closed then look at all other pipes connected to the upstream junction
                         '   until the last open pipe is found.

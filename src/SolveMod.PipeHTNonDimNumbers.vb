@@ -339,7 +339,7 @@ Partial Module SolveMod
         For j As Integer = 1 To MaxJctIndex
             ' Only compressors of junction type 17 are checked, and junctions with a special
             ' condition are skipped.
-            If JctObj(j).JctType <> 17 Then Continue For
+            If JctObj(j).JctType <> JunctionTypeEnum.PUMP Then Continue For
             If JctObj(j).JPump.PumpCategory <> PumpCategoryENUM.CompressorMap Then Continue For
             If JctObj(j).SpecialCondition Then Continue For
 

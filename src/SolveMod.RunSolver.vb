@@ -776,7 +776,7 @@ CheckOpt:   ' START GOAL SEEK OPTIMIZATION LOOP
                         For TankIndex = 1 To MaxJctIndex
                             ' JctType 2 is treated as a finite tank here, as its JTank member is
                             ' read.
-                            If JctObj(TankIndex).JctType = 2 AndAlso JctObj(TankIndex).JTank.ConcsDiff Then
+                            If JctObj(TankIndex).JctType = JunctionTypeEnum.TANK AndAlso JctObj(TankIndex).JTank.ConcsDiff Then
                                 TanksConcsDiffer = True
                                 TankMessage = TankMessage & JctObj(TankIndex).NumberAndName(True, 1, True) & vbCrLf
                             End If

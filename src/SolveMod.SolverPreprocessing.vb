@@ -331,7 +331,7 @@ Partial Module SolveMod
     Private Sub ResetControllingPumps()
         Dim JctIndex As Integer
         For JctIndex = 1 To MaxJctIndex
-            If JctObj(JctIndex).JctType = 17 Then
+            If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
                 With JctObj(JctIndex).JPump
                     If (.IsControlDischargePressurePump Or .IsControlSuctionPressurePump) And .ControlIfExceeded >= 1 Then .IsPumpControlling = False
                 End With
@@ -621,7 +621,7 @@ Partial Module SolveMod
                     ' transient 0.8 give 40. AlwaysUseAbsolute overrides this.
                     If .PctDependentValues = 1 And Not AlwaysUseAbsolute Then
                         ParamValue = SteadyValue * TransValue
-                    ElseIf JctObj(jct).JctType = 27 Then
+                    ElseIf JctObj(jct).JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
                         ParamValue = TransValue * 100.0F
                     Else
                         ParamValue = TransValue

@@ -590,9 +590,9 @@ Partial Module SolveMod
 
                     ' For junction type 9 not in the inadequate state, and for types 17 and 15,
                     ' only DT_In is set; DT_Out stays 0.
-                    If GlobalDeclarations.JctObj(UpJct).JctType = 9 And Not GlobalDeclarations.JctObj(UpJct).GetJctState() = GlobalDeclarations.jctstatusEnum.jctstatusInadequate Then
+                    If GlobalDeclarations.JctObj(UpJct).JctType = JunctionTypeEnum.CONTROL_VALVE And Not GlobalDeclarations.JctObj(UpJct).GetJctState() = GlobalDeclarations.jctstatusEnum.jctstatusInadequate Then
                         DT_In(PipeIndex) = (GlobalDeclarations.JctObj(UpJct).OutputTemperatureStag - GlobalDeclarations.PipeObj(PipeIndex).OutputTemperatureStag(1))
-                    ElseIf GlobalDeclarations.JctObj(UpJct).JctType = 17 Or GlobalDeclarations.JctObj(UpJct).JctType = 15 Then
+                    ElseIf GlobalDeclarations.JctObj(UpJct).JctType = JunctionTypeEnum.PUMP Or GlobalDeclarations.JctObj(UpJct).JctType = JunctionTypeEnum.HEAT_EXCH Then
                         DT_In(PipeIndex) = (GlobalDeclarations.JctObj(UpJct).OutputTemperatureStag - GlobalDeclarations.PipeObj(PipeIndex).OutputTemperatureStag(1))
                     Else
                         If SOLVMOD2.KJct(UpJct, PipeIndex, GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe, 0, -1, 0) > 0 Or (GlobalDeclarations.PipeObj(PipeIndex).ChokeStatus = GlobalDeclarations.ChokeParams.CHOKED_REGULAR And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe > 0) Then
@@ -604,11 +604,11 @@ Partial Module SolveMod
                         End If
 
                         'force the temperature change to zero when known pressure and known temperature
-                        If GlobalDeclarations.JctObj(DnJct).JctType = 2 And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe > 0 Then
+                        If GlobalDeclarations.JctObj(DnJct).JctType = JunctionTypeEnum.TANK And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe > 0 Then
                             DT_Out(PipeIndex) = 0
                         End If
 
-                        If GlobalDeclarations.JctObj(UpJct).JctType = 2 And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe < 0 Then
+                        If GlobalDeclarations.JctObj(UpJct).JctType = JunctionTypeEnum.TANK And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe < 0 Then
                             DT_In(PipeIndex) = 0
                         End If
 
@@ -645,12 +645,12 @@ Partial Module SolveMod
                         ' This must come after the K-based block above, which would otherwise
                         ' overwrite the zero: a type 2 downstream junction with forward flow
                         ' always ends with DT_Out = 0.
-                        If GlobalDeclarations.JctObj(DnJct).JctType = 2 And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe > 0 Then
+                        If GlobalDeclarations.JctObj(DnJct).JctType = JunctionTypeEnum.TANK And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe > 0 Then
                             DT_Out(PipeIndex) = 0
                         End If
                         ' Likewise, DT_In ends as 0 when the upstream junction is type 2 and flow
                         ' is reversed.
-                        If GlobalDeclarations.JctObj(UpJct).JctType = 2 And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe < 0 Then
+                        If GlobalDeclarations.JctObj(UpJct).JctType = JunctionTypeEnum.TANK And GlobalDeclarations.PipeObj(PipeIndex).OutputFlowPipe < 0 Then
                             DT_In(PipeIndex) = 0
                         End If
                     End If

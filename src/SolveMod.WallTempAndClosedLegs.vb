@@ -482,9 +482,9 @@ Partial Module SolveMod
                             IsReadyToUpdate = -1
                         ElseIf JctObj(Jct).SolutionStatus = 0 Then
                             IsReadyToUpdate = -1
-                        ElseIf JctObj(Jct).JctType = 16 AndAlso SprayJctIsOpen(Jct, True) Then
+                        ElseIf JctObj(Jct).JctType = JunctionTypeEnum.SPRAY AndAlso SprayJctIsOpen(Jct, True) Then
                             IsReadyToUpdate = -1
-                        ElseIf JctObj(Jct).JctType = 28 Then
+                        ElseIf JctObj(Jct).JctType = JunctionTypeEnum.WEIR Then
                             If SolverLegObj(LegIdx).JctIndexAtEndPoint(2) = Jct Then
                                 IsReadyToUpdate = -1
                             End If
@@ -498,12 +498,12 @@ Partial Module SolveMod
                                         ' For this junction with SpecialConditionSolver ≥ 3, the
                                         ' leg is ready only if the valve passes pressure from the
                                         ' other leg.
-                                        If JctObj(Jct).JctType = 27 And JctObj(Jct).SpecialConditionSolver >= 3 Then 'Check if other side has driving pressure
+                                        If JctObj(Jct).JctType = JunctionTypeEnum.THREE_WAY_VALVE And JctObj(Jct).SpecialConditionSolver >= 3 Then 'Check if other side has driving pressure
                                             If ThreeWayValveCanPassPressure(LegIdx, Leg, Jct) Then
                                                 IsReadyToUpdate = -1
                                                 Exit For
                                             End If
-                                        ElseIf JctObj(Jct).JctType = 28 Then
+                                        ElseIf JctObj(Jct).JctType = JunctionTypeEnum.WEIR Then
                                             ' There is no Exit For here, so a later leg at the
                                             ' same junction can still make this leg ready.
                                             IsReadyToUpdate = 0
@@ -519,8 +519,8 @@ Partial Module SolveMod
                         ' These checks run after readiness is found and can only clear it, never
                         ' set it.
                         If JctObj(Jct).SpecialConditionSolver = 1 Then
-                            If JctObj(Jct).JctType = 16 And JctObj(Jct).NumberOfPipes > 1 Then
-                            ElseIf JctObj(Jct).JctType = 3 Then
+                            If JctObj(Jct).JctType = JunctionTypeEnum.SPRAY And JctObj(Jct).NumberOfPipes > 1 Then
+                            ElseIf JctObj(Jct).JctType = JunctionTypeEnum.FLOW_KNOWN Then
                                 If JctObj(Jct).JFlowKnown.UseReferencePressure Then
                                 Else
                                     IsReadyToUpdate = 0
@@ -528,7 +528,7 @@ Partial Module SolveMod
                             Else
                                 IsReadyToUpdate = 0
                             End If
-                        ElseIf JctObj(Jct).JctType = 9 And Not JctIsPDCV(Jct) Then
+                        ElseIf JctObj(Jct).JctType = JunctionTypeEnum.CONTROL_VALVE And Not JctIsPDCV(Jct) Then
                             If JctObj(Jct).ModelStatus = 6 Then
                             ElseIf JctObj(Jct).ModelStatus = 2 Then
                             ElseIf JctObj(Jct).ModelStatus = 3 Or JctObj(Jct).ModelStatus = 4 Then
@@ -541,13 +541,13 @@ Partial Module SolveMod
                             Else
                                 IsReadyToUpdate = 0
                             End If
-                        ElseIf JctObj(Jct).JctType = 17 Then
+                        ElseIf JctObj(Jct).JctType = JunctionTypeEnum.PUMP Then
                             If Not JctObj(Jct).SpecialConditionSolver = 2 And Not IsSubmergedPump(Jct) Then
                                 IsReadyToUpdate = 0
                             ElseIf JctObj(Jct).ModelStatus = 5 Then
                                 IsReadyToUpdate = 0
                             End If
-                        ElseIf JctObj(Jct).JctType = 27 Then
+                        ElseIf JctObj(Jct).JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
                             If JctIdx = 1 Then
                                 If SolverLegObj(LegIdx).PipeIndex(1) = JctObj(Jct).PipeIndex(2) And (JctObj(Jct).SpecialConditionSolver = 3 Or JctObj(Jct).SpecialConditionSolver = 1) Then
                                     IsReadyToUpdate = 0
@@ -561,7 +561,7 @@ Partial Module SolveMod
                                     IsReadyToUpdate = 0
                                 End If
                             End If
-                        ElseIf JctObj(Jct).JctType = 21 Then
+                        ElseIf JctObj(Jct).JctType = JunctionTypeEnum.RELIEF_VALVE Then
                             If Not JctObj(Jct).SpecialConditionSolver = 2 Then
                                 IsReadyToUpdate = 0
                             End If
@@ -574,7 +574,7 @@ Partial Module SolveMod
                             ' For type 28, status 8 becomes 9 or 10 depending on which end of the
                             ' leg was reached. It only returns to 0 once it has been reached from
                             ' the opposite end.
-                            If JctObj(Jct).JctType = 28 Then
+                            If JctObj(Jct).JctType = JunctionTypeEnum.WEIR Then
                                 If JctObj(Jct).SolutionStatus = 8 Then
                                     If SolverLegObj(LegIdx).JctIndexAtEndPoint(2) = Jct Then
                                         JctObj(Jct).SolutionStatus = 9
@@ -733,7 +733,7 @@ Partial Module SolveMod
                             If TestValue Then
                                 ' A type 1 junction with a nonzero FlowJct adds its own flow to
                                 ' the balance.
-                                If JctObj(Jct).JctType = 1 And Not JctObj(Jct).FlowJct = 0 Then
+                                If JctObj(Jct).JctType = JunctionTypeEnum.BRANCH And Not JctObj(Jct).FlowJct = 0 Then
                                     LegFlowInto = JctObj(Jct).FlowJct
                                 Else
                                     LegFlowInto = 0

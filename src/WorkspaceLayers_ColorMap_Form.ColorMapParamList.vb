@@ -508,7 +508,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
                 ' Junctions are counted from index 1 to MaxJctIndex, so an entry at index 0 is
                 ' never counted.
                 For JctCounter As Integer = 1 To MaxJctIndex
-                    If JctObj(JctCounter).JctType = 17 Then
+                    If JctObj(JctCounter).JctType = JunctionTypeEnum.PUMP Then
                         PumpCount += 1
                     End If
                 Next
@@ -518,7 +518,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
                 For JctCounter As Integer = 1 To MaxJctIndex
                     ' A junction is counted as a valve when its JctType is any one of these six
                     ' values.
-                    If JctObj(JctCounter).JctType = 8 Or JctObj(JctCounter).JctType = 9 Or JctObj(JctCounter).JctType = 10 Or JctObj(JctCounter).JctType = 21 Or JctObj(JctCounter).JctType = 27 Or JctObj(JctCounter).JctType = 25 Then
+                    If JctObj(JctCounter).JctType = JunctionTypeEnum.VALVE Or JctObj(JctCounter).JctType = JunctionTypeEnum.CONTROL_VALVE Or JctObj(JctCounter).JctType = JunctionTypeEnum.CHECK_VALVE Or JctObj(JctCounter).JctType = JunctionTypeEnum.RELIEF_VALVE Or JctObj(JctCounter).JctType = JunctionTypeEnum.THREE_WAY_VALVE Or JctObj(JctCounter).JctType = JunctionTypeEnum.AIR_VALVE Then
                         ValveCount += 1
                     End If
                 Next
@@ -526,7 +526,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
             Case OutputParamGroupEnum.paramGroupHexSmry, OutputParamGroupEnum.paramGroupHexTransient
                 Dim HEXCount As Integer = 0
                 For JctCounter As Integer = 1 To MaxJctIndex
-                    If JctObj(JctCounter).JctType = 15 Then
+                    If JctObj(JctCounter).JctType = JunctionTypeEnum.HEAT_EXCH Then
                         HEXCount += 1
                     End If
                 Next
@@ -534,7 +534,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
             Case OutputParamGroupEnum.paramGroupTankSmry, OutputParamGroupEnum.paramGroupTankTransient
                 Dim TankCount As Integer = 0
                 For JctCounter As Integer = 1 To MaxJctIndex
-                    If JctObj(JctCounter).JctType = 2 Then
+                    If JctObj(JctCounter).JctType = JunctionTypeEnum.TANK Then
                         TankCount += 1
                     End If
                 Next

@@ -106,7 +106,7 @@ Partial Friend Class Workspace_Form
                 ' For these junction types, up to three connected pipes store this junction's
                 ' number as an end label. The sign of the stored pipe number picks the end:
                 ' positive updates the downstream label, negative the upstream label.
-                If (JctObj(JctIndex).JctType = 7) Or (JctObj(JctIndex).JctType = 27) Then
+                If (JctObj(JctIndex).JctType = JunctionTypeEnum.TEE_AND_WYE) Or (JctObj(JctIndex).JctType = JunctionTypeEnum.THREE_WAY_VALVE) Then
                     For LP = 1 To 3
                         RegNum = JctObj(JctIndex).PipeNumber(LP)
                         If RegNum <> 0 Then

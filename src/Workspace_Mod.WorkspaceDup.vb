@@ -126,14 +126,14 @@ Partial Module Workspace_Mod
                 ComponentData.SetRawDataReferences(GlobalDeclarations.MaxJctIndex)
                 ' Raw data links are re-pointed only when there is more than one scenario. Type 17
                 ' junctions re-point each pump config's file. Others use the junction's own file.
-                If (Not CommonStrings.EmptyString(GlobalDeclarations.JctObj(GlobalDeclarations.MaxJctIndex).RawDataFileName) Or GlobalDeclarations.JctObj(GlobalDeclarations.MaxJctIndex).JctType = 17) And ComponentData.ScenarioMgr.NumScenarios > 1 Then
+                If (Not CommonStrings.EmptyString(GlobalDeclarations.JctObj(GlobalDeclarations.MaxJctIndex).RawDataFileName) Or GlobalDeclarations.JctObj(GlobalDeclarations.MaxJctIndex).JctType = JunctionTypeEnum.PUMP) And ComponentData.ScenarioMgr.NumScenarios > 1 Then
                     ' An all-False flag array sized by the parent junction count.
                     ReDim scenarioFlags(ComponentData.ScenarioMgr.NumParentJcts)
                     With ComponentData.ScenarioMgr
                         .Scenario(.CurrentNumber).UpdateScenarioJct(GlobalDeclarations.MaxJctIndex, scenarioFlags, False)
                     End With
                     dataSetName = "None"
-                    If GlobalDeclarations.JctObj(GlobalDeclarations.MaxJctIndex).JctType = 17 Then
+                    If GlobalDeclarations.JctObj(GlobalDeclarations.MaxJctIndex).JctType = JunctionTypeEnum.PUMP Then
                         With GlobalDeclarations.JctObj(GlobalDeclarations.MaxJctIndex).JPump
                             For cfg = 1 To .NumConfigs
                                 If Not CommonStrings.EmptyString(.PumpConfig(cfg).RawDataFileName) Then
