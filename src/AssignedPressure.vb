@@ -3229,7 +3229,7 @@ Friend Class AssignedPressure
 
         Dim ArrayI As Integer
 
-        If OtherJct.JctType <> 4 Then Exit Sub
+        If OtherJct.JctType <> JunctionTypeEnum.PRESSURE_KNOWN Then Exit Sub
 
         With OtherJct.JPresKnown
             Stagnation = .Stagnation

@@ -2721,7 +2721,7 @@ Friend Class Branch
         Dim iPipe As Integer
         Dim iVolume As Integer
 
-        If OtherJct.JctType = 1 Then
+        If OtherJct.JctType = JunctionTypeEnum.BRANCH Then
             With OtherJct.JBranch
                 Me.BoundaryFlowType = .BoundaryFlowType
                 Me.BoundaryFlow = .BoundaryFlow

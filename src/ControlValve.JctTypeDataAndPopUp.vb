@@ -485,7 +485,7 @@ Partial Friend Class ControlValve
         If EXE_Mode Then On Error Resume Next
 
         ' Only a JctType 9 source is copied; any other type leaves this valve unchanged.
-        If OtherJct.JctType = 9 Then
+        If OtherJct.JctType = JunctionTypeEnum.CONTROL_VALVE Then
             With OtherJct.JControlValve
                 Me.ValveType = .ValveType
                 Me.ControlType = .ControlType

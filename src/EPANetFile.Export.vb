@@ -141,14 +141,14 @@ Partial Class EPANetFile
                     'a junction remains a junction
                     'The following code will determine how the different junctions are translated into the EPANet file
 
-                    If junc.JctType = 13 Or junc.JctType = 14 Or junc.JctType = 18 Or junc.JctType = 19 Or junc.JctType = 27 Or junc.JctType = 28 Then
+                    If junc.JctType = JunctionTypeEnum.VENTURI Or junc.JctType = JunctionTypeEnum.SCREEN_LOSS Or junc.JctType = JunctionTypeEnum.JET_PUMP Or junc.JctType = JunctionTypeEnum.VOLUME_BALANCE Or junc.JctType = JunctionTypeEnum.THREE_WAY_VALVE Or junc.JctType = JunctionTypeEnum.WEIR Then
                         ShowMsg("Export Error  - " & junc.Name & " is not supported by EPANET")
                         ' Unsupported items are written as a zero-elevation junction with the
                         ' same number, so the node still appears in the file.
                         export.AddJct(junc.Name, junc.Number, 0, 0, 0, "")
                     End If
 
-                    If junc.JctType = 8 Or junc.JctType = 9 Or junc.JctType = 10 Or junc.JctType = 17 Or junc.JctType = 21 Then
+                    If junc.JctType = JunctionTypeEnum.VALVE Or junc.JctType = JunctionTypeEnum.CONTROL_VALVE Or junc.JctType = JunctionTypeEnum.CHECK_VALVE Or junc.JctType = JunctionTypeEnum.PUMP Or junc.JctType = JunctionTypeEnum.RELIEF_VALVE Then
                         ' Orientation comes from the last vertex of the upstream pipe. Equal Y
                         ' sets isVertical, equal X sets isHorizontal, and anything else leaves
                         ' both False. Only isHorizontal is passed on, as the helpers'
@@ -165,9 +165,9 @@ Partial Class EPANetFile
                     End If
 
                     'Begin to write the text to the EPANet file
-                    If junc.JctType = 3 Then export.AddJct(junc.Name, junc.Number, Round(junc.Elevation * Convert_To_Feet(junc.ElevationUnits), 2), junc.JFlowKnown.Flow, 0, "")
-                    If junc.JctType = 4 Then export.AddReservoir(junc.Number, junc.JPresKnown.Pressure, 0, "")
-                    If junc.JctType = 17 Then
+                    If junc.JctType = JunctionTypeEnum.FLOW_KNOWN Then export.AddJct(junc.Name, junc.Number, Round(junc.Elevation * Convert_To_Feet(junc.ElevationUnits), 2), junc.JFlowKnown.Flow, 0, "")
+                    If junc.JctType = JunctionTypeEnum.PRESSURE_KNOWN Then export.AddReservoir(junc.Number, junc.JPresKnown.Pressure, 0, "")
+                    If junc.JctType = JunctionTypeEnum.PUMP Then
                         ' The upstream bookend must be added before the link because it
                         ' advances nxtAvailPipeNumber. The link then runs from
                         ' nxtAvailPipeNumber - 1 to nxtAvailPipeNumber, which is the number
@@ -218,7 +218,7 @@ Partial Class EPANetFile
                         End If
                         AddDownstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
 
-                    ElseIf junc.JctType = 8 Then
+                    ElseIf junc.JctType = JunctionTypeEnum.VALVE Then
                         AddUpstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
                         Pipe_Dia_in = Round(PipeObj(junc.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(junc.GetUpstreamPipeIndex(False)).IDUnits) * 12, 4)
                         ' For this throttle control valve, the user loss value is written as
@@ -232,7 +232,7 @@ Partial Class EPANetFile
                         End If
                         AddDownstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
 
-                    ElseIf junc.JctType = 9 Then
+                    ElseIf junc.JctType = JunctionTypeEnum.CONTROL_VALVE Then
                         Select Case (junc.JControlValve.ValveType)
                             Case ValveTypeSetting.Prv
                                 EPAValveTypeName = EPA_ValveTypes.PRV
@@ -259,7 +259,7 @@ Partial Class EPANetFile
                         End If
                         AddDownstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
 
-                    ElseIf junc.JctType = 10 Then
+                    ElseIf junc.JctType = JunctionTypeEnum.CHECK_VALVE Then
                         AddUpstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
                         Dim UpP As Pipe_Cls = PipeObj(junc.GetUpstreamPipeIndex(False))
                         Pipe_Dia_in = Round(UpP.ID * Convert_To_Feet(UpP.IDUnits) * 12, 2)
@@ -279,7 +279,7 @@ Partial Class EPANetFile
                         EPAPipeNumber += 1
                         AddDownstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
 
-                    ElseIf junc.JctType = 21 Then
+                    ElseIf junc.JctType = JunctionTypeEnum.RELIEF_VALVE Then
                         AddUpstreamBookend(junc, isHorizontal, nxtAvailPipeNumber, export, MaxX, MaxY)
                         Pipe_Dia_in = Round(PipeObj(junc.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(junc.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
                         ' A relief valve is written as a PRV whose setting is the crack
@@ -392,8 +392,8 @@ Partial Class EPANetFile
             ' EMITTERS
             For i = 1 To JctObj.Length - 1
                 junc = JctObj(i)
-                If junc Is Nothing OrElse junc.JctType = 12 Then Continue For
-                If junc.JctType = 16 Then
+                If junc Is Nothing OrElse junc.JctType = JunctionTypeEnum.ORIFICE Then Continue For
+                If junc.JctType = JunctionTypeEnum.SPRAY Then
                     ' Only type 16 junctions get emitters, and other spray loss types are
                     ' written as a placeholder junction.
                     If junc.JSpray.LossType = SprayLossTypeSetting.CoefficientInput Then

@@ -2633,7 +2633,7 @@ Friend Class GeneralComponent
         SetLocalLoadFlg = LoadFlag
         LoadFlag = True
 
-        If OtherJct.JctType = 20 Then ' general component
+        If OtherJct.JctType = JunctionTypeEnum.GENCOMP Then ' general component
 
             With OtherJct.JGenComp
                 If CopyLevel = 6 Then

@@ -526,7 +526,7 @@ Partial Friend Class HeatExchanger
         LoadFlag = True
         ' For any other junction type nothing is copied. The LossType default and the setup calls
         ' below still run.
-        If OtherJct.JctType = 15 Then 'HEX Only
+        If OtherJct.JctType = JunctionTypeEnum.HEAT_EXCH Then 'HEX Only
             otherhex = OtherJct.JHeatExch
             ' This path returns before the LossType default and the setup calls at the end. A
             ' CopyLevel 6 copy therefore never runs SetupHexTubeObj, CalcBaseArea or

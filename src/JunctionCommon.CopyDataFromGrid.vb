@@ -51,7 +51,7 @@ Partial Friend Class JunctionCommon
 		' The custom component update runs before the per-row copy, so later checked rows can
 		' overwrite what it sets.
 		If CustomJctcomSelected = True Then
-			If SourceJct.JctType = 17 Then
+			If SourceJct.JctType = JunctionTypeEnum.PUMP Then
 				' The source pump's current configuration is saved so it can be put back after the
 				' update. It is restored only if it still does not exceed NumConfigs.
 				SaveConfig = SourceJct.JPump.CurrentConfig
@@ -63,7 +63,7 @@ Partial Friend Class JunctionCommon
 
 			DBCustom_Mod.UpdateCustomJcts(CompIndex, ComponentData.objtypesEnum.objtypeJct, TempJctArray, False, False)
 
-			If SourceJct.JctType = 17 Then
+			If SourceJct.JctType = JunctionTypeEnum.PUMP Then
 				If Not SaveConfig > SourceJct.JPump.NumConfigs Then
 					SourceJct.JPump.CurrentConfig = SaveConfig
 				End If
@@ -108,7 +108,7 @@ Partial Friend Class JunctionCommon
 							Elevation = .Elevation
 							ElevationUnits = .ElevationUnits.Trim
 						Case jctcomlistItems.jctcomlistElevationOut
-							If SourceJct.JctType = 2 Then
+							If SourceJct.JctType = JunctionTypeEnum.TANK Then
 							Else
 								SecondElevationUsed = .SecondElevationUsed
 								ElevationOut = .ElevationOut
@@ -120,7 +120,7 @@ Partial Friend Class JunctionCommon
 								  ShowMessage("There is an inconsistent units for the outlet elevation at junction J" & ToSTR(Number), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing, 0)
 							End If
 						Case jctcomlistItems.jctcomlistUseInElev
-							If SourceJct.JctType = 2 Then
+							If SourceJct.JctType = JunctionTypeEnum.TANK Then
 							Else
 								SecondElevationUsed = .SecondElevationUsed
 								' Takes this junction's inlet elevation, which is already the
@@ -138,7 +138,7 @@ Partial Friend Class JunctionCommon
 									If Not JctType = 17 Then DesignFactor = .DesignFactor
 							End Select
 						Case jctcomlistItems.jctcomlistInitialPressure
-							If SourceJct.JctType = 2 Or SourceJct.JctType = 4 Then
+							If SourceJct.JctType = JunctionTypeEnum.TANK Or SourceJct.JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
 							ElseIf GetGEJctGridComboListEnum(geJctInitialPressureComboText) = geEnumGridComboListJctSWO.geJctDoNotChange Then
 								InitialPressureType = .InitialPressureType
 								InitialPressure = .InitialPressure
@@ -152,7 +152,7 @@ Partial Friend Class JunctionCommon
 								End If
 							End If
 						Case jctcomlistItems.jctcomlistInitialTemp
-							If SourceJct.JctType = 2 Or SourceJct.JctType = 4 Then
+							If SourceJct.JctType = JunctionTypeEnum.TANK Or SourceJct.JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
 							ElseIf GetGEJctGridComboListEnum(geJctInitialTemperatureComboText) = geEnumGridComboListJctSWO.geJctDoNotChange Then
 								InitialTemperature = .InitialTemperature
 								InitialTemperatureUnits = .InitialTemperatureUnits.Trim

@@ -2965,7 +2965,7 @@ Friend Class Orifice
         Dim SaveLoadFlag As Boolean = LoadFlag
         LoadFlag = True
         'Orifice junction
-        If OtherJct.JctType = 12 Then
+        If OtherJct.JctType = JunctionTypeEnum.ORIFICE Then
             OtherOrifice = OtherJct.JOrifice
             If CopyLevel = 6 Then
                 PressureType = OtherOrifice.PressureType 'if loss type = 2 or 3

@@ -31,7 +31,7 @@ Partial Friend Class Pump
 #Region " Copy022 "
 
         'copy from another junction of the same type to this junction
-        If OtherJct.JctType = 17 Then
+        If OtherJct.JctType = JunctionTypeEnum.PUMP Then
             ' This block runs only when the source junction has JctType 17. For any other type the
             ' sub changes nothing.
             Dim tmpString, val1 As String

@@ -292,7 +292,7 @@ Partial Module SOLVMOD2
         Dim JctObjProperty As JunctionCommon = JctObj(JctIndex)
         ' Types 1, 2, 7 and 16 skip this branch; for the rest only the first positive and the
         ' first negative of pipes 1 and 2 count.
-        If Not (JctObjProperty.JctType = 2) And Not (JctObjProperty.JctType = 1) And Not (JctObjProperty.JctType = 7) And Not (JctObjProperty.JctType = 16) Then
+        If Not (JctObjProperty.JctType = JunctionTypeEnum.TANK) And Not (JctObjProperty.JctType = JunctionTypeEnum.BRANCH) And Not (JctObjProperty.JctType = JunctionTypeEnum.TEE_AND_WYE) And Not (JctObjProperty.JctType = JunctionTypeEnum.SPRAY) Then
             If JctObjProperty.PipeIndexSigned(1) > 0 Then
                 Count = JctObjProperty.PipeIndex(1)
                 DH_Jct = DH_Out(Count)
@@ -308,7 +308,7 @@ Partial Module SOLVMOD2
                 DH_Jct = DH_Jct + DH_In(Count)
             End If
 
-        ElseIf JctObjProperty.JctType = 1 And JctObjProperty.NumberOfPipes = 2 Then
+        ElseIf JctObjProperty.JctType = JunctionTypeEnum.BRANCH And JctObjProperty.NumberOfPipes = 2 Then
             ' Here each of the two pipes adds its own term, so two outflow pipes both count.
             If JctObjProperty.PipeIndexSigned(1) > 0 Then			'Connected
                 Count = JctObjProperty.PipeIndex(1)
@@ -324,7 +324,7 @@ Partial Module SOLVMOD2
                 Count = JctObjProperty.PipeIndex(2)
                 DH_Jct = DH_Jct + DH_In(Count)
             End If
-        ElseIf JctObjProperty.JctType = 2 And JctObjProperty.NumberOfPipes = 1 Then
+        ElseIf JctObjProperty.JctType = JunctionTypeEnum.TANK And JctObjProperty.NumberOfPipes = 1 Then
             If JctObjProperty.PipeIndexSigned(1) > 0 Then 'Connected, so must be a pure branch to nowhere - Work done per mass
                 Count = JctObjProperty.PipeIndex(1)
                 DH_Jct = DH_Out(Count)

@@ -413,7 +413,7 @@ Partial Module SOLVMOD2
     EndOfPipeWithJunction1 = SolveMod.FindPipeEndpoint(Pipe1, JctIndex)
     EndOfPipeWithJunction2 = SolveMod.FindPipeEndpoint(Pipe2, JctIndex)
 
-    If ThisJct.JctType = 2 Or ThisJct.JctType = 4 Then
+    If ThisJct.JctType = JunctionTypeEnum.TANK Or ThisJct.JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
 
         If ThisJct.SpecificJunctionType.BalanceEnergy() = False Then
             CheckSameEnthalpyInOutPipes = True
@@ -547,7 +547,7 @@ Private Sub AdjustKnownStaticPo_Jct(ByRef JctIndex As Integer, ByRef Pipe As Int
 
     ThisJunction = JctObj(JctIndex)
 
-    If ThisJunction.JctType = 4 Then
+    If ThisJunction.JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
         ' The conversion runs only when Stagnation is 1. It uses gamma and the Mach number at the
         ' pipe end that touches the junction.
         If ThisJunction.JPresKnown.Stagnation = 1 Then

@@ -2700,7 +2700,7 @@ Friend Class Screen_Cls
         LoadFlag = True 'do not react to internal changes
         ' 14 is the code this class passes to JunctionTypeText for its own name, so only another
         ' screen is copied.
-        If OtherJct.JctType = 14 Then
+        If OtherJct.JctType = JunctionTypeEnum.SCREEN_LOSS Then
             With OtherJct.JScreen
                 ' CopyLevel 6 copies only the curve and reference density settings. It returns
                 ' without recomputing the base area or K.

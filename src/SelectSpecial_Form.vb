@@ -1301,7 +1301,7 @@ Friend Class SelectSpecial_Form
                                         ' Pump design requirements are only read from junctions of
                                         ' type 17, through JPump. Other junctions are never
                                         ' matched by this sub-criterion.
-                                        If currentJct.JctType = 17 Then
+                                        If currentJct.JctType = JunctionTypeEnum.PUMP Then
                                             numConstraints = currentJct.JPump.NumConstraints
                                             For indexValue = 1 To numConstraints
                                                 If currentJct.JPump.ConstraintName(indexValue) = textInBox Then
@@ -1312,7 +1312,7 @@ Friend Class SelectSpecial_Form
                                         End If
 
                                     Case subselectiontypeEnum.subselectionCVConstraints
-                                        If currentJct.JctType = 9 Then
+                                        If currentJct.JctType = JunctionTypeEnum.CONTROL_VALVE Then
                                             numConstraints = currentJct.JControlValve.NumConstraints
                                             For indexValue = 1 To numConstraints
                                                 If currentJct.JControlValve.ConstraintName(indexValue) = textInBox Then

@@ -830,7 +830,7 @@ Friend Class Separator
         If EXE_Mode Then On Error Resume Next
         ' Type 26 is the junction type whose text this class uses as JctTypeName. Other junction
         ' types leave this object unchanged.
-        If OtherJct.JctType = 26 Then
+        If OtherJct.JctType = JunctionTypeEnum.SEPARATOR_JCT Then
             With OtherJct.JSeparator
                 Me.SeparatorType = .SeparatorType
                 Me.FlowrateUnits = .FlowrateUnits

@@ -204,7 +204,7 @@ Partial Class SizingCostAssignments_UC
                         ' Type 17 junctions belong to the Comp./Fans tab and type 9 junctions to
                         ' the Control Valves tab. The General Junctions case excludes both, so
                         ' each junction shows on exactly one tab.
-                        If jct.JctType = 17 Then Return True
+                        If jct.JctType = JunctionTypeEnum.PUMP Then Return True
                     End If
                 Next
 
@@ -212,7 +212,7 @@ Partial Class SizingCostAssignments_UC
                 If JctObj Is Nothing Then Return False
                 For Each jct As JunctionCommon In JctObj
                     If jct IsNot Nothing Then
-                        If jct.JctType = 9 Then Return True
+                        If jct.JctType = JunctionTypeEnum.CONTROL_VALVE Then Return True
                     End If
                 Next
 

@@ -183,14 +183,14 @@ Partial Friend Class SizingDesignRequirements_UC
                 If (JctObj Is Nothing) Then Return False
                 For Each Jct As JunctionCommon In JctObj
                     If Not Jct Is Nothing Then
-                        If Jct.JctType = 17 Then Return True
+                        If Jct.JctType = JunctionTypeEnum.PUMP Then Return True
                     End If
                 Next
             Case constraintTypeEnum.constraintCVs
                 If (JctObj Is Nothing) Then Return False
                 For Each Jct As JunctionCommon In JctObj
                     If Not Jct Is Nothing Then
-                        If Jct.JctType = 9 Then Return True
+                        If Jct.JctType = JunctionTypeEnum.CONTROL_VALVE Then Return True
                     End If
                 Next
             Case constraintTypeEnum.constraintJcts

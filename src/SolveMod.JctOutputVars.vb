@@ -678,7 +678,7 @@ Partial Module SolveMod
                         J2 = JctObj(JctIndex)
                         ' A junction closed by another object reports 0 through-flow. Type 16 with
                         ' exactly two pipes is excluded and goes on to the checks below.
-                        If Not String.IsNullOrEmpty(JctObj(JctIndex).JctClosedBy) And Not (J2.JctType = 16 And J2.NumberOfPipes = 2) Then 'says closed -- add in check for equiv jct
+                        If Not String.IsNullOrEmpty(JctObj(JctIndex).JctClosedBy) And Not (J2.JctType = JunctionTypeEnum.SPRAY And J2.NumberOfPipes = 2) Then 'says closed -- add in check for equiv jct
                             '   Jct is forced closed by another pipe or vert sep,eq jct, the closing of JctPress and JctLink is handled directly
                             '       forcing Jct(jct).PipeClosedStatus   = ForceClosed and Jct(pipe index - for JctLink closed)
                             '   Here, when a Jct is forced closed set to 0
@@ -690,15 +690,15 @@ Partial Module SolveMod
                         'Removes the problem of junction thru flows between zero and 1% close to the answer
                         '   Bug 5340
                         '========================================================================================
-                        ElseIf (J2.JctType = 2 Or J2.JctType = 4) And J2.NumberOfPipes = 2 Then
+                        ElseIf (J2.JctType = JunctionTypeEnum.TANK Or J2.JctType = JunctionTypeEnum.PRESSURE_KNOWN) And J2.NumberOfPipes = 2 Then
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf J2.JctType = 16 And J2.JctEqnNumber > 0 Then
+                        ElseIf J2.JctType = JunctionTypeEnum.SPRAY And J2.JctEqnNumber > 0 Then
                             'the vapor thru flow is being calculated thru the error pipe
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf J2.JctType = 21 And J2.JctEqnNumber > 0 Then
+                        ElseIf J2.JctType = JunctionTypeEnum.RELIEF_VALVE And J2.JctEqnNumber > 0 Then
                             'the vapor thru flow is being calculated thru the error pipe
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf J2.JctType = 1 And J2.NumberOfPipes = 2 And Not JctObj(JctIndex).FlowJct = 0 Then
+                        ElseIf J2.JctType = JunctionTypeEnum.BRANCH And J2.NumberOfPipes = 2 And Not JctObj(JctIndex).FlowJct = 0 Then
                             'if there is flow thru on a 2 pipe control volume the total flow thru is undefined
                             '   - The implicit junction thru flow calculation which attempts to assign the unused portion
                             '     of the total flow to the opposite branch of a control volume is only valid if the
@@ -707,7 +707,7 @@ Partial Module SolveMod
                             '     (jct(junction).jct(juction).FLowJct) because it is an explicit junction thru flow
                             '     (as compared to an implicit jct(junction).pipe(pipe).PLFThruFlow)
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf J2.JctType = 26 And Not JctObj(JctIndex).FlowJct = 0 Then
+                        ElseIf J2.JctType = JunctionTypeEnum.SEPARATOR_JCT And Not JctObj(JctIndex).FlowJct = 0 Then
                             'This now covers multiphase junction total flow thru
                             TempArray(x) = GetSpecialOutputFlags(3, False)
                         Else
@@ -751,7 +751,7 @@ Partial Module SolveMod
                             ' Type 16 takes its sign from the signed pipe index. If the chosen
                             ' pipe is under a special condition and pipe 2 is not, pipe 2 and its
                             ' sign are used instead.
-                            If J2.JctType = 16 Then
+                            If J2.JctType = JunctionTypeEnum.SPRAY Then
                                 SecondPipe = Math.Sign(JctObj(JctIndex).PipeIndexSigned(1)) ' assume it's pipe 1
                                 If PipeObj(TempPipeIndex).SpecialConditionSolver Then
                                     If JctObj(JctIndex).PipeIndex(2) > 0 Then

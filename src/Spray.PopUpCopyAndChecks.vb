@@ -354,7 +354,7 @@ Partial Friend Class Spray
 
         ' Only a spray junction, type 16, is copied from; any other type leaves this junction's
         ' data as is and only refreshes the loss factor.
-        If OtherJct.JctType = 16 Then
+        If OtherJct.JctType = JunctionTypeEnum.SPRAY Then
             TempOtherJct = OtherJct.JSpray
             If CopyLevel = 6 Then
                 With TempOtherJct

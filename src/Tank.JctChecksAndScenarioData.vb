@@ -28,7 +28,7 @@ Partial Friend Class Tank
         If EXE_Mode Then On Error Resume Next
         ' Settings are copied only when the other junction is also a tank (type 2). Any other type
         ' leaves this tank unchanged.
-        If OtherJct.JctType = 2 Then
+        If OtherJct.JctType = JunctionTypeEnum.TANK Then
             Dim I As Integer
             With OtherJct.JTank
                 DepthUnits = .DepthUnits

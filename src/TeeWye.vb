@@ -1064,7 +1064,7 @@ Friend Class TeeWye
 
         ' Copies only when the other junction is type 7, the type number whose name this class
         ' takes. The cost description is not copied.
-        If OtherJct.JctType = 7 Then
+        If OtherJct.JctType = JunctionTypeEnum.TEE_AND_WYE Then
             TYType = OtherJct.JTeeWye.TYType
             Angle = OtherJct.JTeeWye.Angle
             Rotation = OtherJct.JTeeWye.Rotation

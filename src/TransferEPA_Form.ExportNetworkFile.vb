@@ -173,7 +173,7 @@ Partial Friend Class TransferEPA_Form
                 If ((Junction.JctType >= 2) And (Junction.JctType <= 4)) Or ((Junction.JctType >= 8) And (Junction.JctType <= 10)) Or ((Junction.JctType >= 12) And (Junction.JctType <= 14)) Or ((Junction.JctType >= 17) And (Junction.JctType <= 19)) Or (Junction.JctType >= 21) Then
                     ' These types get a message and a plain junction with zero elevation and
                     ' demand.
-                    If (Junction.JctType = 13) Or (Junction.JctType = 14) Or (Junction.JctType = 18) Or (Junction.JctType = 19) Or (Junction.JctType = 25) Or (Junction.JctType = 27) Or (Junction.JctType = 28) Then
+                    If (Junction.JctType = JunctionTypeEnum.VENTURI) Or (Junction.JctType = JunctionTypeEnum.SCREEN_LOSS) Or (Junction.JctType = JunctionTypeEnum.JET_PUMP) Or (Junction.JctType = JunctionTypeEnum.VOLUME_BALANCE) Or (Junction.JctType = JunctionTypeEnum.AIR_VALVE) Or (Junction.JctType = JunctionTypeEnum.THREE_WAY_VALVE) Or (Junction.JctType = JunctionTypeEnum.WEIR) Then
                         ShowMsg("Export Error  - " & Junction.Name & " is not supported by EPANET, will be exported as a standard junction." & vbCrLf)
                         EPA_Info.AddJct(Junction.Name, Junction.Number, 0, 0, 0, "")
                     End If
@@ -182,7 +182,7 @@ Partial Friend Class TransferEPA_Form
                     ' upstream pipe, and then the bookends are offset along Y. In every other case
                     ' they are offset along X. Both tests are exact equality, so a one-unit
                     ' difference falls to the Else branch.
-                    If (Junction.JctType = 8) Or (Junction.JctType = 9) Or (Junction.JctType = 10) Or (Junction.JctType = 17) Or (Junction.JctType = 21) Then
+                    If (Junction.JctType = JunctionTypeEnum.VALVE) Or (Junction.JctType = JunctionTypeEnum.CONTROL_VALVE) Or (Junction.JctType = JunctionTypeEnum.CHECK_VALVE) Or (Junction.JctType = JunctionTypeEnum.PUMP) Or (Junction.JctType = JunctionTypeEnum.RELIEF_VALVE) Then
                         If Junction.GetUpstreamPipeIndex(False) > 0 AndAlso Junction.CenterY - PipeObj(Junction.GetUpstreamPipeIndex(False)).Ywksp(PipeObj(Junction.GetUpstreamPipeIndex(False)).NumVerticies - 1) = 0 Then
                             isVertical = True
                             inverseID = False
@@ -194,13 +194,13 @@ Partial Friend Class TransferEPA_Form
                             inverseID = False
                         End If
                     End If
-                    If Junction.JctType = 3 Then
+                    If Junction.JctType = JunctionTypeEnum.FLOW_KNOWN Then
                         EPA_Info.AddJct(Junction.Name, Junction.Number, Math.Round(Junction.Elevation * Convert_To_Feet(Junction.ElevationUnits), 2), Junction.JFlowKnown.Flow, 0, "")
                     End If
-                    If Junction.JctType = 4 Then
+                    If Junction.JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
                         EPA_Info.AddReservoir(Junction.Number, Junction.JPresKnown.Pressure, 0)
                     End If
-                    If Junction.JctType = 17 Then
+                    If Junction.JctType = JunctionTypeEnum.PUMP Then
                         AddUpstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
                         ' Only pump type 0 becomes a pump. CurrentConfig 0 means no curve, which
@@ -243,7 +243,7 @@ Partial Friend Class TransferEPA_Form
 
                         AddDownstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
-                    ElseIf Junction.JctType = 8 Then
+                    ElseIf Junction.JctType = JunctionTypeEnum.VALVE Then
                         AddUpstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
                         pipeID = Math.Round(PipeObj(Junction.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(Junction.GetUpstreamPipeIndex(False)).IDUnits) * 12, 4)
@@ -258,7 +258,7 @@ Partial Friend Class TransferEPA_Form
 
                         AddDownstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
-                    ElseIf Junction.JctType = 9 Then
+                    ElseIf Junction.JctType = JunctionTypeEnum.CONTROL_VALVE Then
                         ' Codes 0 to 2 map to PRV, PSV and FCV. Code 3 is written as a plain
                         ' junction with a message.
                         Select Case Junction.JControlValve.ValveType
@@ -288,7 +288,7 @@ Partial Friend Class TransferEPA_Form
 
                         AddDownstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
-                    ElseIf Junction.JctType = 10 Then
+                    ElseIf Junction.JctType = JunctionTypeEnum.CHECK_VALVE Then
                         AddUpstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
                         Dim UpP As Pipe_Cls = PipeObj(Junction.GetUpstreamPipeIndex(False))
@@ -312,7 +312,7 @@ Partial Friend Class TransferEPA_Form
 
                         AddDownstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
-                    ElseIf Junction.JctType = 21 Then
+                    ElseIf Junction.JctType = JunctionTypeEnum.RELIEF_VALVE Then
                         AddUpstreamBookend(Junction, inverseID, nextOpenJctNumber, EPA_Info, xMax, yMax)
 
                         pipeID = Math.Round(PipeObj(Junction.GetUpstreamPipeIndex(False)).ID * Convert_To_Feet(PipeObj(Junction.GetUpstreamPipeIndex(False)).IDUnits) * 12, 2)
@@ -392,9 +392,9 @@ Partial Friend Class TransferEPA_Form
                 Junction = JctObj(i)
                 ' Only type 16 produces an emitter. Loss types 0 and 1 both write LossValue
                 ' unchanged, and any other loss type becomes a plain junction.
-                If Junction Is Nothing OrElse Junction.JctType = 12 Then
+                If Junction Is Nothing OrElse Junction.JctType = JunctionTypeEnum.ORIFICE Then
                     Continue For
-                ElseIf Junction.JctType = 16 Then
+                ElseIf Junction.JctType = JunctionTypeEnum.SPRAY Then
                     If Junction.JSpray.LossType = 0 Then
                         Dim emitterFlow = Junction.JSpray.LossValue
                         EPA_Info.AddEmitter(Junction.Number, emitterFlow)

@@ -424,7 +424,7 @@ Partial Friend Class TransferPipeLayout_Form
 
         For Each Jct As JunctionCommon In JctObj
             If Jct Is Nothing Then Continue For
-            If Jct.JctType = 1 Then Continue For
+            If Jct.JctType = JunctionTypeEnum.BRANCH Then Continue For
 
             Dim CurrentJct As JunctionCommon = Jct
 

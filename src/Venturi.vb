@@ -2653,7 +2653,7 @@ Friend Class Venturi
         OldLoadFlag = LoadFlag
         ' LoadFlag holds off base area recomputes until all fields are copied.
         LoadFlag = True
-        If OtherJct.JctType = 13 Then
+        If OtherJct.JctType = JunctionTypeEnum.VENTURI Then
 
             With OtherJct.JVenturi
                 If CopyLevel = 6 Then
