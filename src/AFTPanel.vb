@@ -398,8 +398,8 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
         ' Color.Empty has alpha 0, so the rectangle and fill below leave the painted background
         ' showing.
         Dim p As New Pen(Color.Empty, 0)
-        Dim bghit As SolidBrush = New SolidBrush(Color.Empty)
-        Dim bfgit As SolidBrush = New SolidBrush(MyBase.ForeColor)
+        Dim BackBrush As SolidBrush = New SolidBrush(Color.Empty)
+        Dim TextBrush As SolidBrush = New SolidBrush(MyBase.ForeColor)
 
         'Computes a new boundary to paint in
         Dim x, y, xpos, ypos As Single
@@ -415,7 +415,7 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
 
         ' Draw border and panel background
         e.Graphics.DrawRectangle(p, 0, 0, x, y)
-        e.Graphics.FillRectangle(bghit, 0, 0, x, y)
+        e.Graphics.FillRectangle(BackBrush, 0, 0, x, y)
 
         'Aligns the string based on alignment
         'Center Text
@@ -466,7 +466,7 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
             ' after it would also be rotated.
             e.Graphics.TranslateTransform(xpos, ypos)
             e.Graphics.RotateTransform(270)
-            e.Graphics.DrawString(Me.Text, Me.Font, bfgit, 0, 0)
+            e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, 0, 0)
 
         Else
             xpos = 0
@@ -506,13 +506,13 @@ System.ComponentModel.DefaultValue(True)> Public Property BorderShowTop() As Boo
             End Select
             e.Graphics.TranslateTransform(xpos, ypos)
             e.Graphics.RotateTransform(90)
-            e.Graphics.DrawString(Me.Text, Me.Font, bfgit, 0, 0, StringFormat.GenericTypographic)
+            e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, 0, 0, StringFormat.GenericTypographic)
 
 
         End If
         p.Dispose()
-        bghit.Dispose()
-        bfgit.Dispose()
+        BackBrush.Dispose()
+        TextBrush.Dispose()
 
     End Sub
     Public Sub PaintPanelBack(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal IsHovering As Boolean)
