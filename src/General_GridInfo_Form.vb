@@ -433,22 +433,22 @@ Public Class General_GridInfo_Form
 
                     ' A 4-column file has no "Split At" column, so every column index shifts left
                     ' by one and every row imports unchecked.
-                    Dim weirOffset As Integer = If(headerRow.Length <> 5, 1, 0)
+                    Dim ColumnOffset As Integer = If(headerRow.Length <> 5, 1, 0)
                     Dim hasSegVariation As Boolean = False
 
-                    For dator As Integer = 1 To lines.Length - 1
-                        Dim currentLine() As String = lines(dator).Split(","c)
-                        newSegLen = CSng(currentLine(SplitIntElvCol.SegLength - weirOffset))
+                    For LineIndex As Integer = 1 To lines.Length - 1
+                        Dim currentLine() As String = lines(LineIndex).Split(","c)
+                        newSegLen = CSng(currentLine(SplitIntElvCol.SegLength - ColumnOffset))
                         ' Total lengths are rebuilt by summing segment lengths. The file's Total
                         ' Length field is only compared against that sum, and any mismatch sets
                         ' hasSegVariation so the segment values win.
                         newTotalLength += newSegLen
-                        If Not NearRealNumbers(newTotalLength, currentLine(SplitIntElvCol.TotalLength - weirOffset), 0.99999) Then hasSegVariation = True
-                        newElv = CSng(currentLine(SplitIntElvCol.Elevation - weirOffset))
-                        newName = currentLine(SplitIntElvCol.Name - weirOffset)
+                        If Not NearRealNumbers(newTotalLength, currentLine(SplitIntElvCol.TotalLength - ColumnOffset), 0.99999) Then hasSegVariation = True
+                        newElv = CSng(currentLine(SplitIntElvCol.Elevation - ColumnOffset))
+                        newName = currentLine(SplitIntElvCol.Name - ColumnOffset)
                         ' Only "Yes" in the first field (in any case, under Option Compare Text)
                         ' checks a row; any other text leaves it unchecked.
-                        newIsChecked = If(weirOffset = 1, False, If(currentLine(0) = "Yes", True, False))
+                        newIsChecked = If(ColumnOffset = 1, False, If(currentLine(0) = "Yes", True, False))
                         AllTotalLengths.Add(newTotalLength)
                         AllSegLengths.Add(newSegLen)
                         AllElevations.Add(newElv)
@@ -513,7 +513,7 @@ Public Class General_GridInfo_Form
                             SetGridCellAlignment(GRD_Info, TextAlignEnum.CenterCenter, 0, col)
                         Next
 
-                        For dator As Integer = 1 To lines.Length - 1
+                        For LineIndex As Integer = 1 To lines.Length - 1
                             ' Before AddItem, .Rows equals the list index of the row about to be
                             ' added (1 for the first data row), which keeps grid rows aligned with
                             ' the rebuilt lists.
