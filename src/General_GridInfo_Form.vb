@@ -566,24 +566,24 @@ Public Class General_GridInfo_Form
                         ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End Try
-                    For rator As Integer = 0 To GRD_Info.Rows - 1
+                    For RowIndex As Integer = 0 To GRD_Info.Rows - 1
                         Dim printString As String
 
-                        If rator > 0 Then
+                        If RowIndex > 0 Then
                             ' Data rows write Yes or No for the check state, which is the value
                             ' Import reads back.
-                            printString = If(GRD_Info.GetCellCheck(rator, SplitIntElvCol.SplitOn) = CheckEnum.Checked, "Yes", "No")
+                            printString = If(GRD_Info.GetCellCheck(RowIndex, SplitIntElvCol.SplitOn) = CheckEnum.Checked, "Yes", "No")
                         Else
                             ' The header's first field drops the line break entirely so it reads
                             ' exactly "Split At", which Import requires.
-                            printString = GRD_Info.TextMatrix(rator, 0).Replace(vbNewLine, "")
+                            printString = GRD_Info.TextMatrix(RowIndex, 0).Replace(vbNewLine, "")
                         End If
 
-                        For cutor As Integer = 1 To GRD_Info.Cols - 1
+                        For ColIndex As Integer = 1 To GRD_Info.Cols - 1
                             ' Line breaks become spaces so the two-line headers stay on one line
                             ' and in one field. Import matches the "Total Length" prefix of the
                             ' result.
-                            printString &= "," & GRD_Info.TextMatrix(rator, cutor).Replace(vbNewLine, " ")
+                            printString &= "," & GRD_Info.TextMatrix(RowIndex, ColIndex).Replace(vbNewLine, " ")
                         Next
                         PrintLine(writeFileNumber, printString)
 
