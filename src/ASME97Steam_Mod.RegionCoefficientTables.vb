@@ -475,9 +475,9 @@ Partial Module ASME97Steam_Mod
         Dim PropertyForDifP As Double
         Dim DifP As Double
         Dim PropertyForGivenP As Double
-        Dim Sweeper As Integer
+        Dim IterationCount As Integer
 
-        Sweeper = 0
+        IterationCount = 0
 
         ' At most 100 updates are made. If it does not converge, Pasme keeps the last update,
         ' which was never checked, and no error is raised.
@@ -490,7 +490,7 @@ Partial Module ASME97Steam_Mod
                 Exit Do
             End If
 
-            Sweeper = Sweeper + 1
+            IterationCount = IterationCount + 1
 
             ' The slope is sampled at 0.5% above the current pressure. The step scales with Pasme,
             ' so it stays proportionate at both low and high pressure.
@@ -509,7 +509,7 @@ Partial Module ASME97Steam_Mod
             Else
                 Pasme = 1.01 * Pasme
             End If
-        Loop While Sweeper < 100
+        Loop While IterationCount < 100
 
     End Sub
 
