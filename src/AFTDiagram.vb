@@ -803,11 +803,11 @@ Imports Northwoods.Go.Draw
                     For Each o As GoObject In pick
                         If o.ParentNode Is sele.Current.ParentNode Then Continue For
                         If TypeOf o Is GoImage Then
-                            Dim posy As PointF = New PointF(o.Left + o.Width + 1, o.Top + 1)
-                            While PickObject(True, False, posy, True) IsNot Nothing
-                                posy.X = posy.X + o.Width + 1
+                            Dim pos As PointF = New PointF(o.Left + o.Width + 1, o.Top + 1)
+                            While PickObject(True, False, pos, True) IsNot Nothing
+                                pos.X = pos.X + o.Width + 1
                             End While
-                            sele.Current.ParentNode.Left = sele.Current.ParentNode.Left + posy.X - o.Left
+                            sele.Current.ParentNode.Left = sele.Current.ParentNode.Left + pos.X - o.Left
                             sele.Current.ParentNode.Top = sele.Current.ParentNode.Top + 1
                         End If
                     Next
