@@ -105,7 +105,7 @@ Class CGraphDataSeries
         Dim sb As String() = sa(3).Split(Convert.ToChar(&H12))
         For Each s As String In sb
             If s.Trim = "" Then Continue For
-            Dim saga() As String = s.Split("|")
+            Dim PointFields() As String = s.Split("|")
             Dim p As New SeriesPoint(s)
             ' Points are keyed by the saved index, so a repeated index throws.
             Points.Add(p.index, p)
