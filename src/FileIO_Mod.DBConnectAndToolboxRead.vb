@@ -334,7 +334,7 @@ DBReadError:
         Dim sepType As Integer 'enumerated integer:Uses GlobalDeclarations.sepTypeEnum
         Dim numused_notused(29) As Integer
         Dim startIndex As Integer
-        Dim tookin As Integer
+        Dim LineNum As Integer
 
 
         ErrLocation = ""
@@ -351,10 +351,10 @@ DBReadError:
         Next DataCount
 
         'Read how many tools are being used by the user
-        GetInputLine("NumberOfToolsUsed", tookin, ToolString, ErrLocation)
-        If AllRequired And tookin = 0 Then
+        GetInputLine("NumberOfToolsUsed", LineNum, ToolString, ErrLocation)
+        If AllRequired And LineNum = 0 Then
             GoTo toolboxerror
-        ElseIf (tookin > 0) Then
+        ElseIf (LineNum > 0) Then
             numused = CInteger(ToolString, False)
         End If
         ' Zero used tools counts as an error even when AllRequired is 0.
@@ -363,11 +363,11 @@ DBReadError:
         'read which tools are being used
         'Correct which Toolbox tools are carried since this is used
         'for the prefereces
-        GetInputLine("ToolsUsed", tookin, ToolString, ErrLocation)
+        GetInputLine("ToolsUsed", LineNum, ToolString, ErrLocation)
         ' ToolsUsed is required whatever AllRequired is, because the lines below index through it.
-        If tookin = 0 Then GoTo toolboxerror
+        If LineNum = 0 Then GoTo toolboxerror
         Dim PipeTool() As Integer
-        If (tookin > 0) Then
+        If (LineNum > 0) Then
             ' PipeTool is 1-based. Entry n holds the tool number of the nth used tool, and the
             ' icon, rotation and color lines below are read in that same order and applied through
             ' it.
@@ -385,10 +385,10 @@ DBReadError:
         End If
 
         'The number of tool icons used
-        GetInputLine("ToolIcons", tookin, ToolString, ErrLocation)
-        If AllRequired And tookin = 0 Then
+        GetInputLine("ToolIcons", LineNum, ToolString, ErrLocation)
+        If AllRequired And LineNum = 0 Then
             GoTo toolboxerror
-        ElseIf tookin > 0 Then
+        ElseIf LineNum > 0 Then
             ToolSepsleft = 0
             startIndex = 1
             For DataCount = 1 To numused
@@ -404,10 +404,10 @@ DBReadError:
         End If
 
         'The number of tool icon rotations used
-        GetInputLine("ToolIconRotation", tookin, ToolString, ErrLocation)
-        If AllRequired And tookin = 0 Then
+        GetInputLine("ToolIconRotation", LineNum, ToolString, ErrLocation)
+        If AllRequired And LineNum = 0 Then
             GoTo toolboxerror
-        ElseIf tookin > 0 Then
+        ElseIf LineNum > 0 Then
             ToolSepsleft = 0
             startIndex = 1
             For DataCount = 1 To numused
@@ -420,10 +420,10 @@ DBReadError:
         End If
 
         'The number of tool icon colors used
-        GetInputLine("ToolIconColor", tookin, ToolString, ErrLocation)
-        If AllRequired And tookin = 0 Then
+        GetInputLine("ToolIconColor", LineNum, ToolString, ErrLocation)
+        If AllRequired And LineNum = 0 Then
             GoTo toolboxerror
-        ElseIf tookin > 0 Then
+        ElseIf LineNum > 0 Then
             ToolSepsleft = 0
             startIndex = 1
             For DataCount = 1 To numused
@@ -438,10 +438,10 @@ DBReadError:
         End If
 
         'The number of tools not being used by the user
-        GetInputLine("NumberOfToolsNotUsed", tookin, ToolString, ErrLocation)
-        If AllRequired And tookin = 0 Then
+        GetInputLine("NumberOfToolsNotUsed", LineNum, ToolString, ErrLocation)
+        If AllRequired And LineNum = 0 Then
             GoTo toolboxerror
-        ElseIf (tookin > 0) Then
+        ElseIf (LineNum > 0) Then
             notused = CInteger(ToolString, False)
         End If
 
@@ -449,9 +449,9 @@ DBReadError:
         If notused > 0 Then
 
             'Which tools are not being used
-            GetInputLine("ToolsNotUsed", tookin, ToolString, ErrLocation)
-            If tookin = 0 Then GoTo toolboxerror
-            If (tookin > 0) Then
+            GetInputLine("ToolsNotUsed", LineNum, ToolString, ErrLocation)
+            If LineNum = 0 Then GoTo toolboxerror
+            If (LineNum > 0) Then
                 ' This reuses PipeTool for the not-used list. The used-tool mapping is discarded
                 ' here, so every line that relies on it must be read above.
                 ReDim PipeTool(notused)
@@ -466,10 +466,10 @@ DBReadError:
             End If
 
             'Toolbox Icon when it is not used
-            GetInputLine("ToolsNotUsedIcons", tookin, ToolString, ErrLocation)
-            If AllRequired And tookin = 0 Then
+            GetInputLine("ToolsNotUsedIcons", LineNum, ToolString, ErrLocation)
+            If AllRequired And LineNum = 0 Then
                 GoTo toolboxerror
-            ElseIf tookin > 0 Then
+            ElseIf LineNum > 0 Then
                 ToolSepsleft = 0
                 startIndex = 1
                 For DataCount = 1 To notused
@@ -481,10 +481,10 @@ DBReadError:
             End If
 
             'Toolbox icon rotation when it is not used
-            GetInputLine("ToolsNotUsedIconRotation", tookin, ToolString, ErrLocation)
-            If AllRequired And tookin = 0 Then
+            GetInputLine("ToolsNotUsedIconRotation", LineNum, ToolString, ErrLocation)
+            If AllRequired And LineNum = 0 Then
                 GoTo toolboxerror
-            ElseIf tookin > 0 Then
+            ElseIf LineNum > 0 Then
                 ToolSepsleft = 0
                 startIndex = 1
                 For DataCount = 1 To notused
@@ -497,10 +497,10 @@ DBReadError:
 
         End If
 
-        GetInputLine("ShowShortcutButton", tookin, ToolString, ErrLocation)
-        If AllRequired And tookin = 0 Then
+        GetInputLine("ShowShortcutButton", LineNum, ToolString, ErrLocation)
+        If AllRequired And LineNum = 0 Then
             GoTo toolboxerror
-        ElseIf tookin > 0 Then
+        ElseIf LineNum > 0 Then
             ToolSepsleft = 0
             startIndex = 1
             GetIntegerData(ToolString, startIndex, sepType, toolValue, ToolSepsleft)
@@ -508,10 +508,10 @@ DBReadError:
             ToolboxData(1).ShowShortcutButton = toolValue
         End If
 
-        GetInputLine("ShowShortcutLabel", tookin, ToolString, ErrLocation)
-        If AllRequired And tookin = 0 Then
+        GetInputLine("ShowShortcutLabel", LineNum, ToolString, ErrLocation)
+        If AllRequired And LineNum = 0 Then
             GoTo toolboxerror
-        ElseIf tookin > 0 Then
+        ElseIf LineNum > 0 Then
             ToolSepsleft = 0
             startIndex = 1
             GetIntegerData(ToolString, startIndex, sepType, toolValue, ToolSepsleft)
