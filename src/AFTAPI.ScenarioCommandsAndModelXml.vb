@@ -594,8 +594,8 @@ Partial Module AFTAPI
                     ' written.
                     Call Dialog_Mod.LockBuildFile(True, "")
                 End If
-            Catch etry As Exception
-                Return etry.Message
+            Catch ex As Exception
+                Return ex.Message
             End Try
             Return ""
         End Function
