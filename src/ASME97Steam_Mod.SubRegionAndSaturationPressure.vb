@@ -131,18 +131,18 @@ Partial Module ASME97Steam_Mod
                                         GetSubRegion97 = 5
                                     End If
                                 Else
-                                    Dim Hf3, Hg3, Psat, Tsat, hver As Double
+                                    Dim Hf3, Hg3, Psat, Tsat, Dsat As Double
                                     ' The estimate from h seeds Psat before the two iteration
                                     ' calls, and Tsat is given a fixed start value.
                                     Psat = GetPsatfromHorS(Property2, Property2Type)
                                     Tsat = 460.123
                                     ' The calls with 0 and then 1 feed Hf3 and Hg3 in turn. Psat,
-                                    ' Tsat and hver are passed into each call, so the second call
+                                    ' Tsat and Dsat are passed into each call, so the second call
                                     ' starts from whatever the first left in them.
-                                    IterateToGetPsatTsat(Property1Type, Property1, 0, 4, Psat, Tsat, hver, 0)
-                                    Hf3 = GetASME97PropertyResults(Property2Type, 0, 4, Psat, Tsat, hver, 0)
-                                    IterateToGetPsatTsat(Property1Type, Property1, 1, 4, Psat, Tsat, hver, 0)
-                                    Hg3 = GetASME97PropertyResults(Property2Type, 1, 4, Psat, Tsat, hver, 0)
+                                    IterateToGetPsatTsat(Property1Type, Property1, 0, 4, Psat, Tsat, Dsat, 0)
+                                    Hf3 = GetASME97PropertyResults(Property2Type, 0, 4, Psat, Tsat, Dsat, 0)
+                                    IterateToGetPsatTsat(Property1Type, Property1, 1, 4, Psat, Tsat, Dsat, 0)
+                                    Hg3 = GetASME97PropertyResults(Property2Type, 1, 4, Psat, Tsat, Dsat, 0)
                                     ' Only Hf3 decides here: h below Hf3 gives 4, at or above
                                     ' gives 5.
                                     If Property2 < Hf3 Then
