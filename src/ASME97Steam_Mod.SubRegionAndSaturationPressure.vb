@@ -221,16 +221,16 @@ Partial Module ASME97Steam_Mod
         'Locals
         Dim i As Integer
         Dim phi, hstar, sstar, nstar As Double
-        Dim Posp As Integer
+        Dim NumTerms As Integer
         Dim tmpIPost(), tmpJPost() As Integer
         Dim tmpNPost() As Double
 
         Select Case PropertyType
             Case 3 'Known Property is h
-                Posp = 14
-                ' ReDim gives indices 0 to Posp. Index 0 is never filled or read, and the I, J and
+                NumTerms = 14
+                ' ReDim gives indices 0 to NumTerms. Index 0 is never filled or read, and the I, J and
                 ' n tables must stay the same length and order for the loop.
-                ReDim tmpIPost(Posp), tmpJPost(Posp), tmpNPost(Posp)
+                ReDim tmpIPost(NumTerms), tmpJPost(NumTerms), tmpNPost(NumTerms)
                 nstar = 22
                 hstar = 2600
                 tmpIPost(1) = 0
@@ -279,15 +279,15 @@ Partial Module ASME97Steam_Mod
                 tmpNPost(13) = 3.30611514838798E+18
                 tmpNPost(14) = 8.13641294467829E+37
                 phi = 0
-                For i = 1 To Posp ' Phi will have final result
+                For i = 1 To NumTerms ' Phi will have final result
                     ' Exponents reach 36 and coefficients reach about 1E37, so the shifted terms
                     ' must stay small; the terms depend on heavy cancellation between each other.
                     phi += tmpNPost(i) * Pow(PropertyValue / hstar - 1.02, tmpIPost(i)) * Pow(PropertyValue / hstar - 0.608, tmpJPost(i))
                 Next
                 phi = nstar * phi
             Case 6 'Known Property is s
-                Posp = 10
-                ReDim tmpIPost(Posp), tmpJPost(Posp), tmpNPost(Posp)
+                NumTerms = 10
+                ReDim tmpIPost(NumTerms), tmpJPost(NumTerms), tmpNPost(NumTerms)
                 nstar = 22
                 sstar = 5.2
                 tmpIPost(1) = 0
@@ -323,7 +323,7 @@ Partial Module ASME97Steam_Mod
                 tmpNPost(9) = 1.19254746466473E+11
                 tmpNPost(10) = 1.10649277244882E+36
                 phi = 0
-                For i = 1 To Posp ' Phi will have final result
+                For i = 1 To NumTerms ' Phi will have final result
                     ' Same form as the enthalpy fit, with shifts of 1.03 and 0.699 on s/5.2.
                     phi += tmpNPost(i) * Pow(PropertyValue / sstar - 1.03, tmpIPost(i)) * Pow(PropertyValue / sstar - 0.699, tmpJPost(i))
                 Next
