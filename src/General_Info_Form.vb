@@ -180,7 +180,7 @@ Friend Class General_Info_Form
     Private Sub BTN_Copy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Copy.Click
 
         Dim intLine As Integer
-        Dim IDorigination As String
+        Dim ClipText As String
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
@@ -190,16 +190,16 @@ Friend Class General_Info_Form
 
             ' Lines are joined with CRLF and have no trailing newline. Unlike the file output, the
             ' header is not included.
-            IDorigination = .RENVEVIAList(0).Name
+            ClipText = .RENVEVIAList(0).Name
 
             For intLine = 1 To .RENVEVIAList.Count - 1
-                IDorigination = IDorigination & vbCrLf & LST_Info.RENVEVIAList(intLine).Name
+                ClipText = ClipText & vbCrLf & LST_Info.RENVEVIAList(intLine).Name
             Next intLine
         End With
 
         My.Computer.Clipboard.Clear()
 
-        My.Computer.Clipboard.SetText(IDorigination)
+        My.Computer.Clipboard.SetText(ClipText)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
     End Sub
