@@ -33,7 +33,7 @@ Partial Module FileIO_Mod
         ' back to the caller.
         If EXE_Mode Then On Error Resume Next
         Dim ValS As String
-        Dim VierrN As Integer
+        Dim UnitsPos As Integer
         Dim SkipFlag As Integer = 0
         Dim sepComma As Integer = 0
         Dim SearchS As String
@@ -67,11 +67,11 @@ Partial Module FileIO_Mod
             If InLen = 0 And SkipFlag <> 0 Then Exit Sub
             If InLen > 0 Then
                 Sign = 0
-                ' n walks the Order line and VierrN walks the Units line, and both restart at the
+                ' n walks the Order line and UnitsPos walks the Units line, and both restart at the
                 ' first entry for every section.
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Sized to the table's full parameter count so normal input needs no resize. Index
                 ' 0 is left unused and entries start at 1.
                 ReDim LocalOutputUDT.DisplayOrderPipe(198)
@@ -81,7 +81,7 @@ Partial Module FileIO_Mod
                 Do While Sign = 0
                     ' The units entry is read for every ID, before any filtering, so a rejected ID
                     ' still uses up its unit and the later IDs stay paired with their own units.
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     ' A nonzero Vali from the units read, or an ID outside 1 to 198, drops the
                     ' pair. The 198 must match the size of PipeOutputParams and the count passed
                     ' to SetOutputParamDisplayStatus below.
@@ -132,14 +132,14 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Same pattern as the pipe table with a limit of 70. The ReDim size, the ID check,
                 ' the resize test and the count passed to SetOutputParamDisplayStatus all use 70
                 ' and must change together.
                 ReDim LocalOutputUDT.DisplayOrderJct(70)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 70 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If JctOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -175,12 +175,12 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Pump summary uses a limit of 55 in the same four places.
                 ReDim LocalOutputUDT.DisplayOrderPumpSum(55)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 55 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If PumpSumOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -216,12 +216,12 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Valve summary uses a limit of 31 in the same four places.
                 ReDim LocalOutputUDT.DisplayOrderValveSum(31)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 31 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If ValveSumOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -257,12 +257,12 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Hex summary uses a limit of 25 in the same four places.
                 ReDim LocalOutputUDT.DisplayOrderHexSum(25)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 25 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If HexSumOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -298,12 +298,12 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Tank summary uses a limit of 16 in the same four places.
                 ReDim LocalOutputUDT.DisplayOrderTankSum(16)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 16 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If TankSumOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -339,13 +339,13 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Pump transient shares the limit of 55 with pump summary but checks display
                 ' status in PumpTransSumOutputParams.
                 ReDim LocalOutputUDT.DisplayOrderPumpTrans(55)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 55 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If PumpTransSumOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -381,13 +381,13 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Valve transient shares the limit of 31 with valve summary but checks
                 ' ValveTransSumOutputParams.
                 ReDim LocalOutputUDT.DisplayOrderValveTrans(31)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 31 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If ValveTransSumOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -423,13 +423,13 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Hex transient shares the limit of 25 with hex summary but checks
                 ' HexTransSumOutputParams.
                 ReDim LocalOutputUDT.DisplayOrderHexTrans(25)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 25 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If HexTransSumOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -465,13 +465,13 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Tank transient shares the limit of 16 with tank summary but checks
                 ' TankTransSumOutputParams.
                 ReDim LocalOutputUDT.DisplayOrderTankTrans(16)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 16 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If TankTransSumOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -507,12 +507,12 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Pipe sizing uses a limit of 19 in the same four places.
                 ReDim LocalOutputUDT.DisplayOrderPipeOpt(19)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 19 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If PipeOptOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -548,12 +548,12 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Pipe heat transfer uses a limit of 30 in the same four places.
                 ReDim LocalOutputUDT.DisplayOrderPipeHT(30)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 30 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If PipeHTOutputParams(ParamID).DisplayStatus >= 0 Then
@@ -589,12 +589,12 @@ Partial Module FileIO_Mod
                 Sign = 0
                 n = 1
                 Vali = 0
-                VierrN = 1
+                UnitsPos = 1
                 ' Cost report uses a limit of 23 in the same four places.
                 ReDim LocalOutputUDT.DisplayOrderCostReport(23)
                 GetIntegerData(InS, n, sepComma, ParamID, Sign)
                 Do While Sign = 0
-                    GetStringData(InS2, VierrN, sepComma, ValS, Vali, True)
+                    GetStringData(InS2, UnitsPos, sepComma, ValS, Vali, True)
                     If Vali = 0 And ParamID > 0 And ParamID <= 23 Then
                         'Add another input line to arrays as long as '` is not encountered first
                         If CostReportOutputParams(ParamID).DisplayStatus >= 0 Then
