@@ -154,8 +154,8 @@ Partial Friend Class ExcelExportManager_Form
                         SourceObjectType = objtypesEnum.objtypeJct
                     Case Else
                         ' Any of general tags 1 to 29 identifies a junction output grid.
-                        For Rewire = 1 To 29
-                            If FORMOutput.GridTagJctAll(Rewire) = QuickGrid.Tag Then
+                        For JctGridTagIndex = 1 To 29
+                            If FORMOutput.GridTagJctAll(JctGridTagIndex) = QuickGrid.Tag Then
                                 SourceObjectType = objtypesEnum.objtypeJct
                                 Exit For
                             End If
@@ -164,12 +164,12 @@ Partial Friend Class ExcelExportManager_Form
                         ' It is declared without a value, so it holds the enum's zero value until
                         ' one of the cases above assigns it.
                         If (SourceObjectType = objtypesEnum.objtypeBoth) Then
-                            For RewireBOTH = 1 To 11
-                                If FORMOutput.GridTagSummary(RewireBOTH) = QuickGrid.Tag Then
+                            For SummaryGridTagIndex = 1 To 11
+                                If FORMOutput.GridTagSummary(SummaryGridTagIndex) = QuickGrid.Tag Then
                                     ' Odd summary tags map to summary types and even tags to
                                     ' transient types. Tags 9 to 11 match nothing here and leave
                                     ' the source unchanged.
-                                    Select Case RewireBOTH
+                                    Select Case SummaryGridTagIndex
                                         Case 1
                                             SourceObjectType = objtypesEnum.objtypePumpSummary
                                         Case 3
