@@ -391,7 +391,7 @@ Friend Class DatabaseObject
         Dim ParentDesc As String
         Dim SaveInt, ParentInt As Integer
         Dim SaveUnknown, ParentUnknown As datasourceEnum
-        Dim SaveScenStat, ParentScened As Integer
+        Dim SaveScenStat, ParentScenStat As Integer
         Dim FieldCount As Integer
 
 
@@ -400,8 +400,8 @@ Friend Class DatabaseObject
         Do While FieldCount <= 1
 
             Call GetStringData(ScenarioString, IPos, SepType, SaveDesc, SaveScenStat, True)
-            Call GetStringData(ParentString, ParentPos, SepType, ParentDesc, ParentScened, True)
-            Call CompareDataString(ActionType, BuildScenarioData, SaveDesc, ParentDesc, SaveUnknown, ParentUnknown, SaveScenStat, ParentScened, 0)
+            Call GetStringData(ParentString, ParentPos, SepType, ParentDesc, ParentScenStat, True)
+            Call CompareDataString(ActionType, BuildScenarioData, SaveDesc, ParentDesc, SaveUnknown, ParentUnknown, SaveScenStat, ParentScenStat, 0)
             FieldCount = FieldCount + 1
         Loop
 
@@ -422,8 +422,8 @@ Friend Class DatabaseObject
         Do While FieldCount <= 8
 
             Call GetStringData(ScenarioString, IPos, SepType, SaveDesc, SaveScenStat, True)
-            Call GetStringData(ParentString, ParentPos, SepType, ParentDesc, ParentScened, True)
-            Call CompareDataString(ActionType, BuildScenarioData, SaveDesc, ParentDesc, SaveUnknown, ParentUnknown, SaveScenStat, ParentScened, 0)
+            Call GetStringData(ParentString, ParentPos, SepType, ParentDesc, ParentScenStat, True)
+            Call CompareDataString(ActionType, BuildScenarioData, SaveDesc, ParentDesc, SaveUnknown, ParentUnknown, SaveScenStat, ParentScenStat, 0)
             FieldCount = FieldCount + 1
         Loop
 
@@ -434,8 +434,8 @@ Friend Class DatabaseObject
             Do While FieldCount <= 9
 
                 Call GetStringData(ScenarioString, IPos, SepType, SaveDesc, SaveScenStat, True)
-                Call GetStringData(ParentString, ParentPos, SepType, ParentDesc, ParentScened, True)
-                Call CompareDataString(ActionType, BuildScenarioData, SaveDesc, ParentDesc, SaveUnknown, ParentUnknown, SaveScenStat, ParentScened, 0)
+                Call GetStringData(ParentString, ParentPos, SepType, ParentDesc, ParentScenStat, True)
+                Call CompareDataString(ActionType, BuildScenarioData, SaveDesc, ParentDesc, SaveUnknown, ParentUnknown, SaveScenStat, ParentScenStat, 0)
                 FieldCount = FieldCount + 1
             Loop
 
@@ -454,8 +454,8 @@ Friend Class DatabaseObject
             Do While FieldCount <= 11
 
                 Call GetStringData(ScenarioString, IPos, SepType, SaveDesc, SaveScenStat, True)
-                Call GetStringData(ParentString, ParentPos, SepType, ParentDesc, ParentScened, True)
-                Call CompareDataString(ActionType, BuildScenarioData, SaveDesc, ParentDesc, SaveUnknown, ParentUnknown, SaveScenStat, ParentScened, 0)
+                Call GetStringData(ParentString, ParentPos, SepType, ParentDesc, ParentScenStat, True)
+                Call CompareDataString(ActionType, BuildScenarioData, SaveDesc, ParentDesc, SaveUnknown, ParentUnknown, SaveScenStat, ParentScenStat, 0)
                 FieldCount = FieldCount + 1
             Loop
 
