@@ -27,7 +27,7 @@ Friend NotInheritable Class ComponentType
     ''' <summary>Reservoir open to an outside pressure: the tank junction.</summary>
     Friend Const idx_OutsidePressureJunctionType As Integer = JunctionTypeEnum.TANK
     ''' <summary>Pressurized vessel, always treated as stagnation: the gas accumulator.</summary>
-    Friend Const idx_PressurityJunctionType As Integer = JunctionTypeEnum.GAS_ACCUMULATOR
+    Friend Const idx_GasAccumulatorJunctionType As Integer = JunctionTypeEnum.GAS_ACCUMULATOR
     ''' <summary>Pressure-controlling junction, always treated as static: the control valve.</summary>
     Friend Const idx_PressureControlJunctionType As Integer = JunctionTypeEnum.CONTROL_VALVE
 

@@ -372,7 +372,7 @@ Partial Friend Module SOLVMOD2
         ' report static.
         IsSourceJctStagnation = True 'assume stagnation.. which is opposite of JPresKnown.Static
         Select Case JctObj(jct).JctType
-            Case ComponentType.idx_PressurityJunctionType
+            Case ComponentType.idx_GasAccumulatorJunctionType
                 IsSourceJctStagnation = True
             Case ComponentType.idx_PressureControlJunctionType
                 IsSourceJctStagnation = False
