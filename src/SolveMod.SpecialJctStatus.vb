@@ -31,8 +31,8 @@ Partial Module SolveMod
         ' The cause returned by ControlValveStateChange goes into SolverFailureState. That field
         ' also holds 0 for no failure and 1 for the closed-outlet case.
         Dim ControlValveCause As GlobalDeclarations.CVFailedCause
-        Dim InleggageIndex As Integer = 0
-        Dim InleggageJctIndex() As Integer
+        Dim StateChangeCount As Integer = 0
+        Dim StateChangeJctIndex() As Integer
         ' Zero means no single valve was picked, and only then do relief valves, check valves,
         ' sprays and pumps get checked. Any other value is a junction index, and only that PRV,
         ' PSV or FCV is status-checked on this pass.
@@ -158,11 +158,11 @@ Partial Module SolveMod
                                         '980115
                                         ControlValveFlag = True
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
+                                        StateChangeCount = StateChangeCount + 1
                                         ' ReDim Preserve grows the array by one, so recorded
                                         ' junctions start at index 1 and index 0 stays 0.
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                     ElseIf .JControlValve.FailureActionInletSolver = 0 Then
                                         .PutJctState(jctstatusEnum.jctstatusInadequate)
                                         .ModelStatus = 6 'modelstatusFAILEDOPEN
@@ -172,9 +172,9 @@ Partial Module SolveMod
                                         '980115
                                         ControlValveFlag = True
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                     End If
                                     ' SolverFailureState becomes 1 on every path through this
                                     ' block, including the smart-valve path and a
@@ -207,9 +207,9 @@ Partial Module SolveMod
                                         FORMSolutionProgress.LST_Message.Items.Add("Control valve " & .NumberAndName(True) & " could not control pressure and closed")
                                         FORMSolutionProgress.LST_Message.Items.Add("")
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                         If .JControlValve.SolverFailureState <> ControlValveCause And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                                             .AddTransientMessage(BuildEventMessage(I, EventTime, "lost control and failed closed"), EventTime)
                                         End If
@@ -222,9 +222,9 @@ Partial Module SolveMod
                                         FORMSolutionProgress.LST_Message.Items.Add("Control valve " & .NumberAndName(True) & " could not control pressure and opened")
                                         FORMSolutionProgress.LST_Message.Items.Add("")
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                         If .JControlValve.SolverFailureState <> ControlValveCause And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                                             .AddTransientMessage(BuildEventMessage(I, EventTime, "lost control and failed open"), EventTime)
                                         End If
@@ -287,9 +287,9 @@ Partial Module SolveMod
                                         '980115
                                         ControlValveFlag = True
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                     ElseIf .JControlValve.FailureActionInletSolver = 0 Then
                                         .PutJctState(jctstatusEnum.jctstatusInadequate)
                                         .ModelStatus = 6 'modelstatusFAILEDOPEN
@@ -299,9 +299,9 @@ Partial Module SolveMod
                                         '980115
                                         ControlValveFlag = True
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                     End If
                                     .JControlValve.SolverFailureState = 1
                                 End If
@@ -325,9 +325,9 @@ Partial Module SolveMod
                                         FORMSolutionProgress.LST_Message.Items.Add("")
                                         '980115
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                         If .JControlValve.SolverFailureState <> ControlValveCause And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                                             .AddTransientMessage(BuildEventMessage(I, EventTime, "lost control and failed closed"), EventTime)
                                         End If
@@ -341,9 +341,9 @@ Partial Module SolveMod
                                         FORMSolutionProgress.LST_Message.Items.Add("")
                                         '980115
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                         If .JControlValve.SolverFailureState <> ControlValveCause And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                                             .AddTransientMessage(BuildEventMessage(I, EventTime, "lost control and failed open"), EventTime)
                                         End If
@@ -400,9 +400,9 @@ Partial Module SolveMod
                                         FORMSolutionProgress.LST_Message.Items.Add("")
                                         '980115
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                     ElseIf .JControlValve.FailureActionInletSolver = 0 _
                                         And .JControlValve.ValveState = 0 Then
                                         'Fail to open position
@@ -413,9 +413,9 @@ Partial Module SolveMod
                                         FORMSolutionProgress.LST_Message.Items.Add("")
                                         '980115
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                     End If
 
                                     .JControlValve.SolverFailureState = 1
@@ -451,9 +451,9 @@ Partial Module SolveMod
                                         FORMSolutionProgress.LST_Message.Items.Add("")
                                         '980115
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                         If .JControlValve.SolverFailureState <> ControlValveCause And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                                             .AddTransientMessage(BuildEventMessage(I, EventTime, "lost control and failed closed"), EventTime)
                                         End If
@@ -468,9 +468,9 @@ Partial Module SolveMod
                                         FORMSolutionProgress.LST_Message.Items.Add("")
                                         '980115
                                         Status = False 'can repeat this routine
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                         If .JControlValve.SolverFailureState <> ControlValveCause And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                                             .AddTransientMessage(BuildEventMessage(I, EventTime, "lost control and failed open"), EventTime)
                                         End If
@@ -550,9 +550,9 @@ Partial Module SolveMod
                                         ' Only an opening asks for another pass.
                                         Status = False
                                         'Move this to SolveNewton
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
 
 
                                         ' SpecialValveChange is filled from slot 1, and ReDim
@@ -657,9 +657,9 @@ Partial Module SolveMod
                                         JctObj(I).OutputPressureStag = P_Exit(I)
                                         Status = False
                                         'Move this to SolveNewton
-                                        InleggageIndex = InleggageIndex + 1
-                                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                        InleggageJctIndex(InleggageIndex) = I
+                                        StateChangeCount = StateChangeCount + 1
+                                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                        StateChangeJctIndex(StateChangeCount) = I
                                         NumSpecialValveChange = NumSpecialValveChange + 1
                                         ReDim Preserve SpecialValveChange(NumSpecialValveChange)
                                         Dim args As New List(Of String)
@@ -757,9 +757,9 @@ Partial Module SolveMod
                         End If
                         ' A reported change is recorded even when the valve was not closing and
                         ' Status stays True.
-                        InleggageIndex = InleggageIndex + 1
-                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                        InleggageJctIndex(InleggageIndex) = I
+                        StateChangeCount = StateChangeCount + 1
+                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                        StateChangeJctIndex(StateChangeCount) = I
                     End If
                     CheckValve = Nothing
                 ElseIf JctObj(I).JctType = JunctionTypeEnum.SPRAY And WeakestControlValveIdx = 0 Then
@@ -779,9 +779,9 @@ Partial Module SolveMod
                             FORMSolutionProgress.LST_Message.Items.Add("Spray discharge " & JctObj(I).NumberAndName() & " closed")
                             FORMSolutionProgress.LST_Message.Items.Add("") 'adds blank line
                         End If
-                        InleggageIndex = InleggageIndex + 1
-                        ReDim Preserve InleggageJctIndex(InleggageIndex)
-                        InleggageJctIndex(InleggageIndex) = I
+                        StateChangeCount = StateChangeCount + 1
+                        ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                        StateChangeJctIndex(StateChangeCount) = I
                     End If
                     Spray = Nothing
 
@@ -824,9 +824,9 @@ Partial Module SolveMod
                                     Status = False
                                     FORMSolutionProgress.LST_Message.Items.Add("Pump " & JctObj(I).NumberAndName & " acted like a reverse PRV")
                                     FORMSolutionProgress.LST_Message.Items.Add("") 'adds blank line
-                                    InleggageIndex = InleggageIndex + 1
-                                    ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                    InleggageJctIndex(InleggageIndex) = I
+                                    StateChangeCount = StateChangeCount + 1
+                                    ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                    StateChangeJctIndex(StateChangeCount) = I
                                 End If
 
                             ElseIf Pump.ControlIfExceeded = jControlIfExceededEnum.jFall_Short Then
@@ -843,9 +843,9 @@ Partial Module SolveMod
                                     Status = False
                                     FORMSolutionProgress.LST_Message.Items.Add("Pump " & JctObj(I).NumberAndName & " acted like a reverse PRV")
                                     FORMSolutionProgress.LST_Message.Items.Add("") 'adds blank line
-                                    InleggageIndex = InleggageIndex + 1
-                                    ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                    InleggageJctIndex(InleggageIndex) = I
+                                    StateChangeCount = StateChangeCount + 1
+                                    ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                    StateChangeJctIndex(StateChangeCount) = I
                                 End If
                             End If
 
@@ -867,9 +867,9 @@ Partial Module SolveMod
                                     Status = False
                                     FORMSolutionProgress.LST_Message.Items.Add("Pump " & JctObj(I).NumberAndName & " acted like a reverse PRV")
                                     FORMSolutionProgress.LST_Message.Items.Add("") 'adds blank line
-                                    InleggageIndex = InleggageIndex + 1
-                                    ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                    InleggageJctIndex(InleggageIndex) = I
+                                    StateChangeCount = StateChangeCount + 1
+                                    ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                    StateChangeJctIndex(StateChangeCount) = I
                                     'Check elevated reservoir version
                                     JctObj(I).OutputPressureStag = Pump.PumpControlPressure(DynPressureInPipe_Arrow(I, pipeindex, PipeObj(pipeindex).OutputFlowPipe, False, False))
                                 End If
@@ -890,9 +890,9 @@ Partial Module SolveMod
                                     Status = False
                                     FORMSolutionProgress.LST_Message.Items.Add("Pump " & JctObj(I).NumberAndName & " acted like a reverse PRV")
                                     FORMSolutionProgress.LST_Message.Items.Add("") 'adds blank line
-                                    InleggageIndex = InleggageIndex + 1
-                                    ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                    InleggageJctIndex(InleggageIndex) = I
+                                    StateChangeCount = StateChangeCount + 1
+                                    ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                    StateChangeJctIndex(StateChangeCount) = I
                                 End If
                             End If
                         End If
@@ -917,9 +917,9 @@ Partial Module SolveMod
                                 Pump.IntegralCheckValveClosed = True
                                 FORMSolutionProgress.LST_Message.Items.Add("Pump " & JctObj(I).NumberAndName(True) & " combined check valve at discharge closed")
                                 FORMSolutionProgress.LST_Message.Items.Add("") 'adds blank line
-                                InleggageIndex = InleggageIndex + 1
-                                ReDim Preserve InleggageJctIndex(InleggageIndex)
-                                InleggageJctIndex(InleggageIndex) = I
+                                StateChangeCount = StateChangeCount + 1
+                                ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                                StateChangeJctIndex(StateChangeCount) = I
                             End If
                         ElseIf FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                             '063322 test for steady state pressure Then
@@ -962,9 +962,9 @@ Partial Module SolveMod
                             'pressure rise too high for pump, insufficient speed
                             JctObj(I).ModelStatus = 12 'unpowered pump
                             'typically enters this Pump.state in first iteration if #pumps in parallell >1
-                            InleggageIndex = InleggageIndex + 1
-                            ReDim Preserve InleggageJctIndex(InleggageIndex)
-                            InleggageJctIndex(InleggageIndex) = I
+                            StateChangeCount = StateChangeCount + 1
+                            ReDim Preserve StateChangeJctIndex(StateChangeCount)
+                            StateChangeJctIndex(StateChangeCount) = I
                         End If
                     End If
 
