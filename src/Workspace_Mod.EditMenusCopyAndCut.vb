@@ -350,7 +350,7 @@ Partial Module Workspace_Mod
         Dim ClipString As String
         Dim Action As Integer
         Dim uaa As String
-        Dim supa As Boolean = True
+        Dim DeleteHiddenObjects As Boolean = True
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Call BuildClipString(ClipString, Action)
         If Action <> 0 Then
@@ -364,7 +364,7 @@ Partial Module Workspace_Mod
         My.Computer.Clipboard.SetText(ClipString)
         SetupPrePaste(clipstring:=ClipString)
         FORMWorkspace.UndoString = ClipString
-        WorkspaceDelete(prompt, False, UndoRedoMgr.ActionSetTypeEnum.actionSetCut, DupeSpcl, True, supa)
+        WorkspaceDelete(prompt, False, UndoRedoMgr.ActionSetTypeEnum.actionSetCut, DupeSpcl, True, DeleteHiddenObjects)
         ' UndoFlag is set only after the delete has run.
         FORMWorkspace.UndoFlag = editEnum.EditCut
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
