@@ -468,7 +468,7 @@ Partial Friend Class Venturi_Form
 		'------------------------------------------------------------------------------------------
 		' I: integer variable.
 		' ItemIndex: list index of a checked item
-		' MJPFlag: Boolean variable
+		' UnitFound: Boolean variable
 		'------------------------------------------------------------------------------------------
 		
 		If EXE_Mode Then
@@ -477,7 +477,7 @@ Partial Friend Class Venturi_Form
 		
 		Dim I As Integer
 		Dim ItemIndex As Integer
-		Dim MJPFlag As Boolean
+		Dim UnitFound As Boolean
 		
 		SetupJctName(Me)
 		
@@ -522,8 +522,8 @@ Partial Friend Class Venturi_Form
 			
 			If UnitsExist(.FlowAreaUnits) = True Then
 				' The stored value is shown only if its units were found in the combo.
-				MJPFlag = Change_ComboBox_ListIndex(CMB_FlowAreaUnits, .FlowAreaUnits, False, False, False)
-				If MJPFlag = True Then TXT_FlowArea.Text = ToSTR(.FlowArea)
+				UnitFound = Change_ComboBox_ListIndex(CMB_FlowAreaUnits, .FlowAreaUnits, False, False, False)
+				If UnitFound = True Then TXT_FlowArea.Text = ToSTR(.FlowArea)
 			End If
 			' The area ratio is recalculated once the flow area is loaded.
 			Call FindAreaDimensions()
@@ -563,7 +563,7 @@ Partial Friend Class Venturi_Form
 						End If
 					End If
 				Next 
-				MJPFlag = Change_ComboBox_ListIndex(CMB_MultiplierDiameterUnits, .XUnits, False, False, False)
+				UnitFound = Change_ComboBox_ListIndex(CMB_MultiplierDiameterUnits, .XUnits, False, False, False)
 			End With
 			
 			CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
@@ -578,8 +578,8 @@ Partial Friend Class Venturi_Form
 			End If
 			
 			If UnitsExist(.RestrictedAreaUnits) = True Then
-				MJPFlag = Change_ComboBox_ListIndex(CMB_RestrictedAreaUnits, .RestrictedAreaUnits, False, False, False)
-				If MJPFlag = True Then TXT_RestrictedArea.Text = ToSTR(.RestrictedArea)
+				UnitFound = Change_ComboBox_ListIndex(CMB_RestrictedAreaUnits, .RestrictedAreaUnits, False, False, False)
+				If UnitFound = True Then TXT_RestrictedArea.Text = ToSTR(.RestrictedArea)
 			End If
 			
 			' Constraints are listed only when automated sizing is used. The selection buttons
