@@ -521,12 +521,12 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
 
             Case OutputParamGroupEnum.paramGroupHexSmry, OutputParamGroupEnum.paramGroupHexTransient
 
-                Dim EnevecCount As Integer = 0
+                Dim HeatExchangerCount As Integer = 0
                 For i = 1 To MaxJctIndex
-                    If JctObj(i).JctType = JunctionTypeEnum.HEAT_EXCH Then EnevecCount += 1
+                    If JctObj(i).JctType = JunctionTypeEnum.HEAT_EXCH Then HeatExchangerCount += 1
                 Next i
 
-                NumObjType = EnevecCount
+                NumObjType = HeatExchangerCount
 
             Case OutputParamGroupEnum.paramGroupTankSmry, OutputParamGroupEnum.paramGroupTankTransient
 
