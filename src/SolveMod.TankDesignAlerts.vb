@@ -495,39 +495,39 @@ Partial Module SolveMod
         If DisplayingResults AndAlso UseOutputFileOnly Then
             Dim OutVar11(GlobalDeclarations.MaxPipeIndex) As Double
             Dim OutVar13(GlobalDeclarations.MaxPipeIndex) As Double
-            Dim Startrecord As Integer
-            Dim PipeIndexParam As String
-            Dim Timestample As Integer
-            Dim ReturnDisplay As Boolean
-            Dim AskUserSteadyorFinish As Boolean
+            Dim OutType As Integer
+            Dim Units As String
+            Dim Index As Integer
+            Dim GetTrueInput As Boolean
+            Dim ConvertUnits As Boolean
             ' 193 and 194 select which stored pipe output is read. The first fills KPipe_In and
             ' the second fills KPipe_Out.
-            Startrecord = 193
-            PipeIndexParam = ""
-            Timestample = 0
-            ReturnDisplay = False
-            AskUserSteadyorFinish = False
+            OutType = 193
+            Units = ""
+            Index = 0
+            GetTrueInput = False
+            ConvertUnits = False
             Call GetPipeOutputVars(OutVar11, _
-                                   Startrecord, _
-                                   PipeIndexParam, _
-                                   Timestample, _
-                                   ReturnDisplay, _
-                                   AskUserSteadyorFinish, _
+                                   OutType, _
+                                   Units, _
+                                   Index, _
+                                   GetTrueInput, _
+                                   ConvertUnits, _
                                    TimeStep, _
                                    True)
             ' The arguments are set again so the second read starts from the same inputs as the
             ' first.
-            Startrecord = 194
-            PipeIndexParam = ""
-            Timestample = 0
-            ReturnDisplay = False
-            AskUserSteadyorFinish = False
+            OutType = 194
+            Units = ""
+            Index = 0
+            GetTrueInput = False
+            ConvertUnits = False
             Call GetPipeOutputVars(OutVar13, _
-                                   Startrecord, _
-                                   PipeIndexParam, _
-                                   Timestample, _
-                                   ReturnDisplay, _
-                                   AskUserSteadyorFinish, _
+                                   OutType, _
+                                   Units, _
+                                   Index, _
+                                   GetTrueInput, _
+                                   ConvertUnits, _
                                    TimeStep, _
                                    True)
             For PipeIndex = 1 To GlobalDeclarations.MaxPipeIndex
