@@ -286,7 +286,7 @@ Partial Module SOLVMOD2
     End Function
     ''' <summary>
     ''' Known stagnation enthalpy Ho1 and Mach M1. The loop iterates static T1 and P1, then Po1 and
-    ''' To1, until To1 changes by less than Err in relative terms. dampen carries the sonic speed
+    ''' To1, until To1 changes by less than Err in relative terms. ASonic carries the sonic speed
     ''' from the property call.
     ''' </summary>
     Private Sub CalcProp_Known_Ho_M(ByVal Pipe As Integer, ByVal mdot1 As Double, ByRef Po1 As Double, ByRef To1 As Double, ByVal Ho1 As Double, ByRef P1 As Double, ByRef T1 As Double, ByVal M1 As Double, ByRef Z1 As Double, ByRef GAMMA As Double)
@@ -309,7 +309,7 @@ Partial Module SOLVMOD2
 
         V1 = PipeObj(Pipe).OutputRg(1)
 
-        Dim dampen As Double
+        Dim ASonic As Double
         Dim Delta As Double
         Dim I As Long = 0
         Dim Err As Double = 0.000001
@@ -320,15 +320,15 @@ Partial Module SOLVMOD2
 
             I = I + 1
             Last = To1
-            GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, dampen)
+            GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, ASonic)
             If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
 
 
             ' Static enthalpy is the stagnation value minus the kinetic term built from the
-            ' velocity dampen*M1.
-            Dim HL As Double = Ho1 - 0.5 * dampen ^ 2 * M1 ^ 2 / 25036.849038259825
+            ' velocity ASonic*M1.
+            Dim HL As Double = Ho1 - 0.5 * ASonic ^ 2 * M1 ^ 2 / 25036.849038259825
 
-            v = M1 * dampen
+            v = M1 * ASonic
 
             ' With M1 = 0 the velocity is zero. A tiny velocity keeps the division finite, which
             ' gives a very large A.
@@ -403,8 +403,8 @@ Partial Module SOLVMOD2
         Po1 = PStag(-1, P1, M1, GAMMA, V1, To1, T1)
         To1 = T_FROM_H_Arrow(Ho1, Po1, Pipe)
 
-        Dim dampen As Double
-        GetProps_Cp_Gamma_Z_ASonic(Pipe, To1, Po1, G_t, GAMMA, Z1, dampen,,,,,,,)
+        Dim ASonic As Double
+        GetProps_Cp_Gamma_Z_ASonic(Pipe, To1, Po1, G_t, GAMMA, Z1, ASonic,,,,,,,)
         If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
         M1 = M_Trans(F_Trans(Po1, To1, mdot1, PipeObj(Pipe).Area(diaChangeEnum.diaSolverReduced)), Z1, GAMMA, V1)
 
@@ -412,14 +412,14 @@ Partial Module SOLVMOD2
 
         ' The sonic speed is recomputed at the estimated static state before the kinetic term is
         ' formed.
-        dampen = a_sonic(Pipe, T1, P1, Z1, GAMMA, V1)
-        Dim HL As Double = Ho1 - 0.5 * dampen ^ 2 * M1 ^ 2 / 25036.849038259825
+        ASonic = a_sonic(Pipe, T1, P1, Z1, GAMMA, V1)
+        Dim HL As Double = Ho1 - 0.5 * ASonic ^ 2 * M1 ^ 2 / 25036.849038259825
 
         T1 = T_FROM_H_Arrow(HL, P1, Pipe)
 
 
         GetPandTStag(Pipe, P1, T1, M1, GAMMA, V1, Po1, To1)
-        GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, dampen,,,,,,,)
+        GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, ASonic,,,,,,,)
         If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
 
 
@@ -436,16 +436,16 @@ Partial Module SOLVMOD2
             I = I + 1
             Last = To1
             MachX = M1
-            HL = Ho1 - 0.5 * dampen ^ 2 * M1 ^ 2 / 25036.849038259825
+            HL = Ho1 - 0.5 * ASonic ^ 2 * M1 ^ 2 / 25036.849038259825
             T1 = T_FROM_H_Arrow(HL, P1, Pipe)
-            GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, dampen)
+            GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, ASonic)
             If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
             Rho1 = rho(Pipe, P1, T1, V1, Z1)
             If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
             Mdot_x = mdot1 / PipeObj(Pipe).Area(diaChangeEnum.diaSolverReduced) / Rho1
             ' The velocity is mass flux over density, and the Mach number is that velocity over
             ' the sonic speed.
-            M1 = Mdot_x / dampen
+            M1 = Mdot_x / ASonic
 
             ' M1 is capped at 1 because this routine never returns supersonic values.
             If M1 > 1 Then M1 = 1
@@ -514,24 +514,24 @@ Partial Module SOLVMOD2
         To1 = T_FROM_H_Arrow(Ho1, Po1, Pipe)
 
 
-        Dim dampen As Double
+        Dim ASonic As Double
 
-        GetProps_Cp_Gamma_Z_ASonic(Pipe, To1, Po1, G_t, GAMMA, Z1, dampen,,,,,,,)
+        GetProps_Cp_Gamma_Z_ASonic(Pipe, To1, Po1, G_t, GAMMA, Z1, ASonic,,,,,,,)
 
         If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
         M1 = M_Trans(F_Trans(Po1, To1, mdot1, PipeObj(Pipe).Area(diaChangeEnum.diaSolverReduced)), Z1, GAMMA, V1)
         GetPandTStatic(Pipe, Po1, To1, M1, GAMMA, V1, P1, T1)
 
-        dampen = a_sonic(Pipe, T1, P1, Z1, GAMMA, V1)
-        ' Same kinetic term as elsewhere, written as (dampen*M1)^2.
-        Dim HL As Double = Ho1 - 0.5 * (dampen * M1) ^ 2 / 25036.849038259825
+        ASonic = a_sonic(Pipe, T1, P1, Z1, GAMMA, V1)
+        ' Same kinetic term as elsewhere, written as (ASonic*M1)^2.
+        Dim HL As Double = Ho1 - 0.5 * (ASonic * M1) ^ 2 / 25036.849038259825
 
         T1 = T_FROM_H_Arrow(HL, P1, Pipe)
 
         To1 = TStag(Pipe, T1, P1, M1, GAMMA, V1, To1)
         If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
 
-        GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, dampen,,,,,,,)
+        GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, ASonic,,,,,,,)
         If SolverError <= -5 Then Exit Sub
 
 
@@ -552,7 +552,7 @@ Partial Module SOLVMOD2
                 MachX = M1
 
                 To1 = TStag(Pipe, T1, P1, M1, GAMMA, V1, To1)
-                GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, dampen)
+                GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, ASonic)
                 If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
 
                 M1 = M_Trans(F_Trans(Po1, To1, mdot1, PipeObj(Pipe).Area(diaChangeEnum.diaSolverReduced)), Z1, GAMMA, V1)
@@ -584,16 +584,16 @@ Partial Module SOLVMOD2
                 I = I + 1
                 Last = To1
                 MachX = M1
-                HL = Ho1 - 0.5 * dampen ^ 2 * M1 ^ 2 / 25036.849038259825
+                HL = Ho1 - 0.5 * ASonic ^ 2 * M1 ^ 2 / 25036.849038259825
                 ' P1 is taken from the previous pass's M1 and T1, before T1 is updated below.
                 P1 = PStatic(Pipe, Po1, M1, GAMMA, V1, To1, T1)
                 T1 = T_FROM_H_Arrow(HL, P1, Pipe)
-                GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, dampen)
+                GetProps_Cp_Gamma_Z_ASonic(Pipe, T1, P1, G_t, GAMMA, Z1, ASonic)
                 If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
                 rho1 = rho(Pipe, P1, T1, V1, Z1)
                 If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
                 Mdot_x = mdot1 / PipeObj(Pipe).Area(diaChangeEnum.diaSolverReduced) / rho1
-                M1 = Mdot_x / dampen
+                M1 = Mdot_x / ASonic
                 If M1 = 0.0 Then Exit Do
                 ' The zero check comes before the cap because the relative test divides by M1.
                 If M1 > 1 Then M1 = 1
