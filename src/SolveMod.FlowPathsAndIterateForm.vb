@@ -122,7 +122,7 @@ Partial Module SolveMod
         Dim FlowDescString, FlowChangeUnits, PressureChangeUnits, PressureUnitsSet As String
         Dim absPress As Single
         Dim tString As String
-        Dim HasMoney As Boolean
+        Dim IsFirstCostType As Boolean
         Dim i As Integer
         Dim DefaultSizingFactorType As Integer
 
@@ -276,14 +276,14 @@ Partial Module SolveMod
                 'Write out the include objective costs
                 tString = tString + " - Objective Costs Include "
                 If OptimizationData.NumObjectiveCostTypes > 0 Then
-                    ' HasMoney is True only before the first name, so no comma goes before it.
+                    ' IsFirstCostType is True only before the first name, so no comma goes before it.
                     ' Types A, B, C read "A, B, C".
-                    HasMoney = True
+                    IsFirstCostType = True
                     For i = 1 To OptimizationData.NumObjectiveCostTypes
-                        If Not HasMoney Then
+                        If Not IsFirstCostType Then
                             tString = tString + ", "
                         End If
-                        HasMoney = False
+                        IsFirstCostType = False
                         tString = tString + GetObjectiveCostTypeName(OptimizationData.ObjectiveCostType(i), False)
                     Next i
                 Else
