@@ -223,7 +223,7 @@ Partial Friend Class Tank_Form
     End Sub
 
     Private Sub BTN_SetJctCost_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        Dim Whatever As System.Windows.Forms.DialogResult
+        Dim Result As System.Windows.Forms.DialogResult
         Dim CostAppMgr As CostApplicationMgr_Form
 
         ' The cost manager is set up for junction index 0, and its result is read back from
@@ -239,9 +239,9 @@ Partial Friend Class Tank_Form
         CostAppMgr = New CostApplicationMgr_Form
         CostAppMgr.SetupForm(ComponentData.objtypesEnum.objtypeJct, 0)
 
-        Whatever = CostAppMgr.ShowDialog(Me)
+        Result = CostAppMgr.ShowDialog(Me)
         ' Any result other than OK leaves FormJctObj and the cost list unchanged.
-        If Whatever = Windows.Forms.DialogResult.OK Then
+        If Result = Windows.Forms.DialogResult.OK Then
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
