@@ -27,7 +27,7 @@ Partial Module ModelData_Mod
     Dim RowCntr As Integer
     Dim hasData As Boolean
     Dim TempString As String
-    Dim SundandObjIndex As Integer
+    Dim ScenarioListIndex As Integer
     Dim ScenarioJctData As String
     Dim ScenarioObj As Scenario
     Dim NewColor As Color
@@ -80,10 +80,10 @@ Partial Module ModelData_Mod
                   Exit Do
                 End If
                 ScenarioObj = ScenarioMgr.Scenario(hScenario)
-                SundandObjIndex = ScenarioObj.FindObjIndexInScenarioList(nodeTypeEnum.nttJunction, JctObj(Int2).Number, 0, False)
-                If SundandObjIndex > -1 Then
+                ScenarioListIndex = ScenarioObj.FindObjIndexInScenarioList(nodeTypeEnum.nttJunction, JctObj(Int2).Number, 0, False)
+                If ScenarioListIndex > -1 Then
                   hasData = True
-                  ScenarioJctData = ScenarioObj.ScenarioJctListData(SundandObjIndex, False)
+                  ScenarioJctData = ScenarioObj.ScenarioJctListData(ScenarioListIndex, False)
                   TempString = ScenarioMgr.BuildJctScenarioData(jctDataTypeEnum.jdtData, sOldData, ScenarioJctData, ScenarioObj.Name)
                   sOldData = TempString
                 End If
@@ -278,7 +278,7 @@ Partial Module ModelData_Mod
     Dim CurrentGen, NewRow As Integer
     Dim hasAnyAddLoss, hasData As Boolean
     Dim TempString As String
-    Dim SundandObjIndex As Integer
+    Dim ScenarioListIndex As Integer
     Dim ScenarioPipeData As String
     Dim ScenarioObj As Scenario
 
@@ -347,10 +347,10 @@ Partial Module ModelData_Mod
                 Exit Do
               End If
               ScenarioObj = ScenarioMgr.Scenario(hScenario)
-              SundandObjIndex = ScenarioObj.FindObjIndexInScenarioList(nodeTypeEnum.nttPipe, PipeObj(PipeObjIndex).Number, 0, False)
-              If SundandObjIndex > -1 Then
+              ScenarioListIndex = ScenarioObj.FindObjIndexInScenarioList(nodeTypeEnum.nttPipe, PipeObj(PipeObjIndex).Number, 0, False)
+              If ScenarioListIndex > -1 Then
                 hasData = True
-                ScenarioPipeData = ScenarioObj.ScenarioPipeListData(SundandObjIndex, False)
+                ScenarioPipeData = ScenarioObj.ScenarioPipeListData(ScenarioListIndex, False)
                 TempString = ScenarioMgr.BuildPipeScenarioData(jctDataTypeEnum.jdtData, sOldData, ScenarioPipeData, ScenarioObj.Name, False, appNumbers.appNumberCurrent, 0)
                 sOldData = TempString
               End If
