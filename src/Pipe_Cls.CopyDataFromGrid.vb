@@ -274,12 +274,12 @@ Partial Friend Class Pipe_Cls
                                 Dim friction As Object = MyPipeDefinition.FrictionValue(FrictionSetIndex) * Convert_From_Feet(thisSourceRoughnessUnits)
                                 'Before testing change to string check to see
                                 'if the roundoff is the same and if so don't change the None
-                                Dim sicks As String = friction.ToString()
-                                Dim dot As Integer = sicks.IndexOf(".")
-                                Dim sicksR As String = thisSourceRoughness.ToString()
-                                Dim dotR As Integer = sicksR.IndexOf(".")
-                                Dim sc As Object = sicks.Substring(dot + 1).Length()
-                                Dim scR As Object = sicksR.Substring(dotR + 1).Length()
+                                Dim FrictionStr As String = friction.ToString()
+                                Dim dot As Integer = FrictionStr.IndexOf(".")
+                                Dim RoughnessStr As String = thisSourceRoughness.ToString()
+                                Dim dotR As Integer = RoughnessStr.IndexOf(".")
+                                Dim sc As Object = FrictionStr.Substring(dot + 1).Length()
+                                Dim scR As Object = RoughnessStr.Substring(dotR + 1).Length()
                                 Dim mn As Object = Math.Min(sc, scR)
                                 ' Each value's digit count after the decimal point is taken from
                                 ' its string form, and both values are rounded to the smaller
