@@ -395,7 +395,7 @@ Partial Module ModelData_Mod
 
         Dim JctIDX_Start As Integer
         Dim JctIDX_Stop As Integer
-        Dim StitchJctIDX As Integer
+        Dim JctTypeIDX As Integer
         Dim TempList(29) As String
         Dim IndexList(29) As Integer
         Dim MaxJct As Integer
@@ -411,10 +411,10 @@ Partial Module ModelData_Mod
         Else
             JctIDX_Start = JctType
             JctIDX_Stop = JctType
-            ' StitchJctIDX is only set here, and the single-row branch indexes the grid with it. A
+            ' JctTypeIDX is only set here, and the single-row branch indexes the grid with it. A
             ' nonzero RowFill therefore needs a specific JctType; with JctType = 0 it would read
             ' grid 0.
-            StitchJctIDX = JctType
+            JctTypeIDX = JctType
         End If
         '
         'Remove All Junction Tabs
@@ -468,32 +468,32 @@ Partial Module ModelData_Mod
         End If
         '
         If RowFill = 0 Then
-            For StitchJctIDX = JctIDX_Start To JctIDX_Stop
-                If IsJctTypeValidForApp(StitchJctIDX) Then
-                    If IsAtleastOneShown(StitchJctIDX, 2) Then
-                        FillMDGridForType(StitchJctIDX, FORMInput.GRDLST_JunctionInput(StitchJctIDX), RowFill)
+            For JctTypeIDX = JctIDX_Start To JctIDX_Stop
+                If IsJctTypeValidForApp(JctTypeIDX) Then
+                    If IsAtleastOneShown(JctTypeIDX, 2) Then
+                        FillMDGridForType(JctTypeIDX, FORMInput.GRDLST_JunctionInput(JctTypeIDX), RowFill)
                     End If
                 End If
-            Next StitchJctIDX
+            Next JctTypeIDX
 
             '
             'Make all the TAB's visible
             FORMInput.TAB_MDJunctions.Visible = True
-            For StitchJctIDX = JctIDX_Start To JctIDX_Stop
-                If IsJctTypeValidForApp(StitchJctIDX) Then
-                    If IsAtleastOneShown(StitchJctIDX, 2) Then
+            For JctTypeIDX = JctIDX_Start To JctIDX_Stop
+                If IsJctTypeValidForApp(JctTypeIDX) Then
+                    If IsAtleastOneShown(JctTypeIDX, 2) Then
                         ' A grid with only one column has no junction data, so its tab is removed.
-                        If FORMInput.GRDLST_JunctionInput(StitchJctIDX).Cols > 1 Then
+                        If FORMInput.GRDLST_JunctionInput(JctTypeIDX).Cols > 1 Then
                             'Highlight Data Changes
                             If (MDPref.DataChangeType > 0) And (MDPref.MDDisplayType = MDDisplayTypeEnum.mddisplaytypeAncentors) Then
                                 'Ancenstor Comparison
-                                ShowDataChangesOnGrid(FORMInput.GRDLST_JunctionInput(StitchJctIDX), 0, Nothing)
+                                ShowDataChangesOnGrid(FORMInput.GRDLST_JunctionInput(JctTypeIDX), 0, Nothing)
                             End If
                             '
-                            FORMInput.GRDLST_JunctionInput(StitchJctIDX).Visible = True
+                            FORMInput.GRDLST_JunctionInput(JctTypeIDX).Visible = True
                         Else
                             'the Junctio Type tab is there. now there are is no data to show... 
-                            Dim ModelDataJctTabName As String = JunctionTypeText(StitchJctIDX) & "_Table"
+                            Dim ModelDataJctTabName As String = JunctionTypeText(JctTypeIDX) & "_Table"
                             ModelDataJctTabName = ReplaceStringWithString(ModelDataJctTabName, " ", "_", False)
                             RemoveTabFromTabStrip(FORMInput.TAB_MDJunctions, ModelDataJctTabName)
                         End If
@@ -502,8 +502,8 @@ Partial Module ModelData_Mod
                 '
                 'Make sure each tabpage is scrolled to the top, left position
                 If FORMInput.GRDLST_JunctionInput.Count > 0 Then
-                    If (FORMInput.GRDLST_JunctionInput(StitchJctIDX) IsNot Nothing) Then
-                        With FORMInput.GRDLST_JunctionInput(StitchJctIDX)
+                    If (FORMInput.GRDLST_JunctionInput(JctTypeIDX) IsNot Nothing) Then
+                        With FORMInput.GRDLST_JunctionInput(JctTypeIDX)
                             .Row = -1
                             .Col = -1
                             .TopRow = 1
@@ -512,7 +512,7 @@ Partial Module ModelData_Mod
                     End If
                 End If
                 '
-            Next StitchJctIDX
+            Next JctTypeIDX
 
         Else
             'Reset the Row Data
@@ -521,7 +521,7 @@ Partial Module ModelData_Mod
             Dim JctID As Integer            'given the junction type IDX, drive the actual jctid to be used
             ' Each grid row's RowData holds the junction ID. A value of 0 or less means the row
             ' has no junction, and the row is left as it is.
-            JctID = CType(FORMInput.GRDLST_JunctionInput(StitchJctIDX).get_RowData(RowFill), Integer)
+            JctID = CType(FORMInput.GRDLST_JunctionInput(JctTypeIDX).get_RowData(RowFill), Integer)
 
             If JctID > 0 Then
                 'if this is a valid junction
@@ -530,14 +530,14 @@ Partial Module ModelData_Mod
                     Select Case MDPref.MDDisplayType
                         Case MDDisplayTypeEnum.mddisplaytypeCurrentOnly
                             'only current time step
-                            JctObj(JctID).FillMDGrid(JctType, RowFill, FORMInput.GRDLST_JunctionInput(StitchJctIDX), RowFill, "")
-                            SetGridCellAlignment(FORMInput.GRDLST_JunctionInput(StitchJctIDX), C1.Win.C1FlexGrid.TextAlignEnum.CenterBottom, RowFill, 0)
+                            JctObj(JctID).FillMDGrid(JctType, RowFill, FORMInput.GRDLST_JunctionInput(JctTypeIDX), RowFill, "")
+                            SetGridCellAlignment(FORMInput.GRDLST_JunctionInput(JctTypeIDX), C1.Win.C1FlexGrid.TextAlignEnum.CenterBottom, RowFill, 0)
 
                         Case MDDisplayTypeEnum.mddisplaytypeAncentors
                             'Show Current & Ancestor Scenario Data
-                            JctObj(JctID).FillMDGrid(JctType, RowFill, FORMInput.GRDLST_JunctionInput(StitchJctIDX), RowFill, ScenarioMgr.ActiveScenario.Name)
-                            SetGridCellAlignment(FORMInput.GRDLST_JunctionInput(StitchJctIDX), C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, RowFill, 0)
-                            With FORMInput.GRDLST_JunctionInput(StitchJctIDX)
+                            JctObj(JctID).FillMDGrid(JctType, RowFill, FORMInput.GRDLST_JunctionInput(JctTypeIDX), RowFill, ScenarioMgr.ActiveScenario.Name)
+                            SetGridCellAlignment(FORMInput.GRDLST_JunctionInput(JctTypeIDX), C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, RowFill, 0)
+                            With FORMInput.GRDLST_JunctionInput(JctTypeIDX)
                                 'Set Background Color for all but the 1st "Data" Column
                                 If MDPref.NumScenarioColors > 0 Then
                                     ' The last scenario colour is used, or white when no colours
@@ -546,7 +546,7 @@ Partial Module ModelData_Mod
                                 Else
                                     ShowPipeBackColor = System.Drawing.Color.White
                                 End If
-                                SetGridCellColor(FORMInput.GRDLST_JunctionInput(StitchJctIDX), ShowPipeBackColor, RowFill, 1, RowFill, .Cols - 1)
+                                SetGridCellColor(FORMInput.GRDLST_JunctionInput(JctTypeIDX), ShowPipeBackColor, RowFill, 1, RowFill, .Cols - 1)
                                 '
                                 'Draw a border unless we are on the last row
                                 If RowFill < (.Rows - 1) Then
@@ -556,14 +556,14 @@ Partial Module ModelData_Mod
                             '
                             'Highlight Data Changes
                             If (MDPref.DataChangeType > 0) Then
-                                ShowDataChangesOnGrid(FORMInput.GRDLST_JunctionInput(StitchJctIDX), RowFill, ShowPipeBackColor)
+                                ShowDataChangesOnGrid(FORMInput.GRDLST_JunctionInput(JctTypeIDX), RowFill, ShowPipeBackColor)
                             End If
 
                     End Select
                 End If
             End If
             '
-            With FORMInput.GRDLST_JunctionInput(StitchJctIDX)
+            With FORMInput.GRDLST_JunctionInput(JctTypeIDX)
                 .Row = -1
                 .Col = -1
                 .TopRow = 1
