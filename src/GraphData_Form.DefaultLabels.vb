@@ -26,7 +26,7 @@ Partial Class GraphData_Form
         Dim i As Integer, j As Integer
         Dim PCIdxs(1) As Integer
         Dim NumPumps As Integer
-        Dim SplinterIdx As Integer
+        Dim JctIdx As Integer
         Dim TNum As Integer
         i = 0
         Dim TempStr As String, DescStr As String = ""
@@ -133,10 +133,10 @@ Partial Class GraphData_Form
 
                     'One Pump Curve is selected - and it is at the selected junction
                     With cmb_SystemJunctions
-                        SplinterIdx = JctIndexFromTag(cmb_SystemJunctions.Items(.SelectedIndex).Value)
+                        JctIdx = JctIndexFromTag(cmb_SystemJunctions.Items(.SelectedIndex).Value)
                     End With
 
-                    TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "for Junction") & " " & ToSTR(JctObj(SplinterIdx).Number)
+                    TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "for Junction") & " " & ToSTR(JctObj(JctIdx).Number)
                     TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1)) & " (" & cmb_SystemXUnits.RENVEVIAListSelectedNameDisplayText & ")"
                     TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PressureParameterText(1, 2))
                     If Not String.IsNullOrEmpty(cmb_SystemYUnits.RENVEVIAListSelectedNameDisplayText) Then
