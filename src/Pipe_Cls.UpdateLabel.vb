@@ -17,7 +17,7 @@ Partial Friend Class Pipe_Cls
 		Dim textAddSpace As Single
 		Dim modLabelWidth, modLabelHeight, perpLine As Single
 		Dim newX, newY As Single
-		Dim unPointedSegNum As Integer
+		Dim MidPointNum As Integer
 		Dim mAFTLabel As AFTDiagramLabel
 
 		mAFTLabel = GoPipe.AFTLabel
@@ -67,7 +67,7 @@ Partial Friend Class Pipe_Cls
 
 		' Index of the middle point used as the anchor on bent pipes: 3 points give 2, 4 or 5
 		' points give 3.
-		unPointedSegNum = CType(mGoPipe.RealLink, GoStroke).PointsCount \ 2 + 1
+		MidPointNum = CType(mGoPipe.RealLink, GoStroke).PointsCount \ 2 + 1
 
 		LabelText = "P" & ToSTR(Number) & " "
 
@@ -142,13 +142,13 @@ Partial Friend Class Pipe_Cls
 					Dim newSlope As Single
 					' This is the chord's Y at the middle point's X. Comparing it with the middle
 					' point's Y decides which side of the bend the label goes.
-					newSlope = Me.mvarY(1) - Me(1) * midSegAngle + Me(unPointedSegNum) * midSegAngle 'new slope line with simulated slope of zero 
-					If Me.mvarY(unPointedSegNum) < newSlope Then
-						newX = Me(unPointedSegNum) + modLabelHeight * deltaY
-						newY = Me.mvarY(unPointedSegNum) - modLabelHeight * deltaX
+					newSlope = Me.mvarY(1) - Me(1) * midSegAngle + Me(MidPointNum) * midSegAngle 'new slope line with simulated slope of zero 
+					If Me.mvarY(MidPointNum) < newSlope Then
+						newX = Me(MidPointNum) + modLabelHeight * deltaY
+						newY = Me.mvarY(MidPointNum) - modLabelHeight * deltaX
 					Else
-						newX = Me(unPointedSegNum) - modLabelHeight * deltaY
-						newY = Me.mvarY(unPointedSegNum) + modLabelHeight * deltaX
+						newX = Me(MidPointNum) - modLabelHeight * deltaY
+						newY = Me.mvarY(MidPointNum) + modLabelHeight * deltaX
 					End If
 				End If
 				' The label is centred horizontally on the computed point.
@@ -199,13 +199,13 @@ Partial Friend Class Pipe_Cls
 					newY = 0.5 * (Me.mvarY(1) + Me.mvarY(CType(mGoPipe.RealLink, GoStroke).PointsCount)) + modLabelHeight * deltaX
 				Else
 					Dim newSlope As Single
-					newSlope = Me.mvarY(1) - Me(1) * midSegAngle + Me(unPointedSegNum) * midSegAngle 'new slope line with simulated slope of zero 
-					If Me.mvarY(unPointedSegNum) < newSlope Then
-						newX = Me(unPointedSegNum) - modLabelHeight * deltaY
-						newY = Me.mvarY(unPointedSegNum) - modLabelHeight * deltaX
+					newSlope = Me.mvarY(1) - Me(1) * midSegAngle + Me(MidPointNum) * midSegAngle 'new slope line with simulated slope of zero 
+					If Me.mvarY(MidPointNum) < newSlope Then
+						newX = Me(MidPointNum) - modLabelHeight * deltaY
+						newY = Me.mvarY(MidPointNum) - modLabelHeight * deltaX
 					Else
-						newX = Me(unPointedSegNum) + modLabelHeight * deltaY
-						newY = Me.mvarY(unPointedSegNum) + modLabelHeight * deltaX
+						newX = Me(MidPointNum) + modLabelHeight * deltaY
+						newY = Me.mvarY(MidPointNum) + modLabelHeight * deltaX
 					End If
 				End If
 				LabelX = newX - labelWidth / 2
@@ -241,12 +241,12 @@ Partial Friend Class Pipe_Cls
 					LabelX = 0.5 * (Me(1) + Me(CType(mGoPipe.RealLink, GoStroke).PointsCount)) + cosX
 					LabelY = 0.5 * (Me.mvarY(1) + Me.mvarY(CType(mGoPipe.RealLink, GoStroke).PointsCount)) - labelHeight
 				Else
-					If Me(unPointedSegNum) < Me(1) Then
-						LabelX = Me(unPointedSegNum)
-						LabelY = Me.mvarY(unPointedSegNum) - labelHeight
+					If Me(MidPointNum) < Me(1) Then
+						LabelX = Me(MidPointNum)
+						LabelY = Me.mvarY(MidPointNum) - labelHeight
 					Else
-						LabelX = Me(unPointedSegNum) + cosX
-						LabelY = Me.mvarY(unPointedSegNum) - labelHeight
+						LabelX = Me(MidPointNum) + cosX
+						LabelY = Me.mvarY(MidPointNum) - labelHeight
 					End If
 				End If
 			End If
@@ -276,12 +276,12 @@ Partial Friend Class Pipe_Cls
 					LabelX = 0.5 * (Me(1) + Me(CType(mGoPipe.RealLink, GoStroke).PointsCount)) + cosX
 					LabelY = 0.5 * (Me.mvarY(1) + Me.mvarY(CType(mGoPipe.RealLink, GoStroke).PointsCount)) - labelHeight
 				Else
-					If Me(unPointedSegNum) < Me(1) Then
-						LabelX = Me(unPointedSegNum)
-						LabelY = Me.mvarY(unPointedSegNum) - labelHeight
+					If Me(MidPointNum) < Me(1) Then
+						LabelX = Me(MidPointNum)
+						LabelY = Me.mvarY(MidPointNum) - labelHeight
 					Else
-						LabelX = Me(unPointedSegNum) + cosX
-						LabelY = Me.mvarY(unPointedSegNum) - labelHeight
+						LabelX = Me(MidPointNum) + cosX
+						LabelY = Me.mvarY(MidPointNum) - labelHeight
 					End If
 				End If
 			End If
