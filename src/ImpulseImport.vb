@@ -84,8 +84,8 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
         Dim ParentField As String
         Dim pipedatasource As GlobalDeclarations.datasourceEnum
         Dim junctionVariableDataSource As GlobalDeclarations.datasourceEnum
-        Dim ScenarioPipeBundle As Integer
-        Dim ParentPipeBundle As Integer
+        Dim ScenarioCount As Integer
+        Dim ParentCount As Integer
         Dim mBranchType As Integer
         Dim ScenarioPipe As Integer
         Dim ParentPipe As Integer
@@ -124,7 +124,7 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
             If CurrentField = 6 Then
                 ' Field 6 is a counter field. SetCounterFieldInfo sets the branch counts and data
                 ' type used by the variable block at field 7.
-                Call CommonStrings.SetCounterFieldInfo(ActionType, 2, ScenarioPipeBundle, IPos, ScenarioString, ParentPipeBundle, ParentPos, ParentString, CompDataType, ScenarioField, ParentField, NumScenarioValues, ScenarioDataType, 0)
+                Call CommonStrings.SetCounterFieldInfo(ActionType, 2, ScenarioCount, IPos, ScenarioString, ParentCount, ParentPos, ParentString, CompDataType, ScenarioField, ParentField, NumScenarioValues, ScenarioDataType, 0)
             Else
                 ScenarioDataType = 0
             End If
@@ -133,7 +133,7 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
         Loop
 
         ThisAction = 7
-        CommonStrings.CompareVariableDataString(ActionType, 2, ThisAction, 2, RecordString, ScenarioPipeBundle, IPos, ScenarioString, ParentPipeBundle, ParentPos, ParentString, CompDataType, pipedatasource, ScenarioName, ScenarioDataType, False, -999)
+        CommonStrings.CompareVariableDataString(ActionType, 2, ThisAction, 2, RecordString, ScenarioCount, IPos, ScenarioString, ParentCount, ParentPos, ParentString, CompDataType, pipedatasource, ScenarioName, ScenarioDataType, False, -999)
         CurrentField = 8
         Do While CurrentField <= 9
             Call ModelFileRead_Mod.GetStringData(ScenarioString, IPos, CompDataType, ScenarioField, NumScenarioValues, True)
@@ -161,7 +161,7 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
                     Else
                         mBranchType = 6
                     End If
-                    CommonStrings.SetCounterFieldInfo(ActionType, mBranchType, ScenarioPipeBundle, IPos, ScenarioString, ParentPipeBundle, ParentPos, ParentString, CompDataType, ScenarioField, ParentField, NumScenarioValues, ScenarioDataType, 0)
+                    CommonStrings.SetCounterFieldInfo(ActionType, mBranchType, ScenarioCount, IPos, ScenarioString, ParentCount, ParentPos, ParentString, CompDataType, ScenarioField, ParentField, NumScenarioValues, ScenarioDataType, 0)
                 End If
             Else
                 ScenarioDataType = 0
@@ -172,8 +172,8 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
         ThisAction = 10
 
         'CHECK # Branch entries if different
-        If ScenarioPipe <> ParentPipe Or (ScenarioPipeBundle <> ParentPipeBundle And ScenarioPipeBundle >= 0) Then
-            For CurrentField = 1 To ScenarioPipeBundle ' Branch x in Scenario File
+        If ScenarioPipe <> ParentPipe Or (ScenarioCount <> ParentCount And ScenarioCount >= 0) Then
+            For CurrentField = 1 To ScenarioCount ' Branch x in Scenario File
                 ' node n, n+1, section
                 Call ModelFileRead_Mod.GetStringData(ScenarioString, IPos, CompDataType, ScenarioField, NumScenarioValues, True)
                 RecordString = RecordString & "," & ScenarioField
@@ -199,7 +199,7 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
 
             ' Parent entries use the parent's own field-8 value for their width, so each side
             ' skips its own number of fields.
-            For CurrentField = 1 To ParentPipeBundle ' Branch x in Parent File
+            For CurrentField = 1 To ParentCount ' Branch x in Parent File
                 ' node n, n+1, section
                 Call ModelFileRead_Mod.GetStringData(ParentString, ParentPos, CompDataType, ParentField, NumParentValues, True)
                 Call ModelFileRead_Mod.GetStringData(ParentString, ParentPos, CompDataType, ParentField, NumParentValues, True)
@@ -220,8 +220,8 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
             ' A negative scenario count that differs from the parent count writes the parent's
             ' entries into the record, then skips Abs(count) scenario entries. Example: scenario
             ' -2 and parent 3 give three parent entries and move IPos past two scenario entries.
-            If (ScenarioPipeBundle <> ParentPipeBundle) And ScenarioPipeBundle < 0 Then 'number of node pairs does not match
-                For CurrentField = 1 To ParentPipeBundle ' Branch x in Parent File
+            If (ScenarioCount <> ParentCount) And ScenarioCount < 0 Then 'number of node pairs does not match
+                For CurrentField = 1 To ParentCount ' Branch x in Parent File
                     ' adds branches to the scenario data
                     ' node n, n+1, section
                     Call ModelFileRead_Mod.GetStringData(ParentString, ParentPos, CompDataType, ParentField, NumParentValues, True)
@@ -245,7 +245,7 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
                     End If
                 Next CurrentField
 
-                For CurrentField = 1 To Math.Abs(ScenarioPipeBundle) ' Branch x in Scenario File
+                For CurrentField = 1 To Math.Abs(ScenarioCount) ' Branch x in Scenario File
                     ' node n, n+1, section
                     Call ModelFileRead_Mod.GetStringData(ScenarioString, IPos, CompDataType, ScenarioField, NumScenarioValues, True)
                     Call ModelFileRead_Mod.GetStringData(ScenarioString, IPos, CompDataType, ScenarioField, NumScenarioValues, True)
@@ -270,7 +270,7 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
                     ScenarioDataType = 0
                 End If
                 'Loops thru each field of each pipe in Scenario file - same number as parent
-                For CurrentField = 1 To ParentPipeBundle ' Branch x in Parent File
+                For CurrentField = 1 To ParentCount ' Branch x in Parent File
                     ' node 1, node 2, section
                     Call ModelFileRead_Mod.GetStringData(ScenarioString, IPos, CompDataType, ScenarioField, NumScenarioValues, True)
                     Call ModelFileRead_Mod.GetStringData(ParentString, ParentPos, CompDataType, ParentField, NumParentValues, True)
@@ -334,33 +334,33 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
             If CurrentField = 34 Then
                 ' Number of Compressible values after the Comp Option - depends on option
                 If NumScenarioValues <> 0 Then
-                    ScenarioPipeBundle = CommonNumbers.CInteger(ParentField, False)
+                    ScenarioCount = CommonNumbers.CInteger(ParentField, False)
                 Else
-                    ScenarioPipeBundle = CommonNumbers.CInteger(ScenarioField, False)
+                    ScenarioCount = CommonNumbers.CInteger(ScenarioField, False)
                 End If
                 ' Number of Compressible values after the Comp Option - depends on option
-                ParentPipeBundle = CommonNumbers.CInteger(ParentField, False)
+                ParentCount = CommonNumbers.CInteger(ParentField, False)
                 ' Compressibility options 2 to 4, 6 and 7 carry one value in the block at field
                 ' 36, and every other option carries none. Example: option 3 gives a count of 1,
                 ' option 5 gives 0.
-                Select Case ScenarioPipeBundle
+                Select Case ScenarioCount
                     Case 2 To 4, 6, 7
-                        ScenarioPipeBundle = 1
+                        ScenarioCount = 1
                     Case Else
-                        ScenarioPipeBundle = 0
+                        ScenarioCount = 0
                 End Select
-                Select Case ParentPipeBundle
+                Select Case ParentCount
                     Case 2 To 4, 6, 7
-                        ParentPipeBundle = 1
+                        ParentCount = 1
                     Case Else
-                        ParentPipeBundle = 0
+                        ParentCount = 0
                 End Select
             End If
         Next CurrentField
 
         ' surge and leak values after compressibility options before rest of branch data
         ThisAction = 36
-        CommonStrings.CompareVariableDataString(ActionType, 2, ThisAction, 2, RecordString, ScenarioPipeBundle, IPos, ScenarioString, ParentPipeBundle, ParentPos, ParentString, CompDataType, pipedatasource, ScenarioName, 0, False, -999)
+        CommonStrings.CompareVariableDataString(ActionType, 2, ThisAction, 2, RecordString, ScenarioCount, IPos, ScenarioString, ParentCount, ParentPos, ParentString, CompDataType, pipedatasource, ScenarioName, 0, False, -999)
 
         For CurrentField = 38 To 48
             Call ModelFileRead_Mod.GetStringData(ScenarioString, IPos, CompDataType, ScenarioField, NumScenarioValues, True)
@@ -389,7 +389,7 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
             If CurrentField = 63 Then
                 ' Field 63 is the counter for the variable block at field 64, read with counter
                 ' mode 4.
-                Call CommonStrings.SetCounterFieldInfo(ActionType, 4, ScenarioPipeBundle, IPos, ScenarioString, ParentPipeBundle, ParentPos, ParentString,
+                Call CommonStrings.SetCounterFieldInfo(ActionType, 4, ScenarioCount, IPos, ScenarioString, ParentCount, ParentPos, ParentString,
       CompDataType, ScenarioField, ParentField, NumScenarioValues, ScenarioDataType, 0)
             Else
                 ScenarioDataType = 0
@@ -398,7 +398,7 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
         Next CurrentField
 
         ThisAction = 64
-        CommonStrings.CompareVariableDataString(ActionType, 2, ThisAction, 4, RecordString, ScenarioPipeBundle, IPos, ScenarioString, ParentPipeBundle,
+        CommonStrings.CompareVariableDataString(ActionType, 2, ThisAction, 4, RecordString, ScenarioCount, IPos, ScenarioString, ParentCount,
     ParentPos, ParentString, CompDataType, pipedatasource, ScenarioName, ScenarioDataType, False, -999)
 
         ' remaining values
@@ -412,26 +412,26 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
         'Reads in the model field length
 
         If NumScenarioValues Then
-            ScenarioPipeBundle = 0
+            ScenarioCount = 0
         Else
-            ScenarioPipeBundle = CommonNumbers.CInteger(ScenarioField, False)
+            ScenarioCount = CommonNumbers.CInteger(ScenarioField, False)
         End If
-        ParentPipeBundle = CommonNumbers.CInteger(ParentField, False)
+        ParentCount = CommonNumbers.CInteger(ParentField, False)
 
         ThisAction = 66
         ' Field 66 is cut by the length read from field 65, not by separator, so separator
         ' characters inside it do not split it. Example: IPos 10 and length 5 take characters 10
         ' to 14 and move IPos to 16, past the separator that follows. The length check keeps
         ' Substring inside the string.
-        If ScenarioPipeBundle > 0 And IPos + ScenarioPipeBundle - 1 <= ScenarioString.Length Then
+        If ScenarioCount > 0 And IPos + ScenarioCount - 1 <= ScenarioString.Length Then
             NumScenarioValues = 0
-            ScenarioField = ScenarioString.Substring(IPos - 1, ScenarioPipeBundle)
-            IPos = IPos + ScenarioPipeBundle + 1
+            ScenarioField = ScenarioString.Substring(IPos - 1, ScenarioCount)
+            IPos = IPos + ScenarioCount + 1
         Else
             ' When the text cannot be cut, the cursor still moves one character. For ActionType 1
             ' or 4, a zero length with an unflagged value keeps an empty string as the scenario
             ' value. Every other case flags the field with -1.
-            If (ActionType = 1 Or ActionType = 4) And NumScenarioValues = 0 And ScenarioPipeBundle = 0 Then
+            If (ActionType = 1 Or ActionType = 4) And NumScenarioValues = 0 And ScenarioCount = 0 Then
                 ScenarioField = ""
                 IPos = IPos + 1
             Else
@@ -443,9 +443,9 @@ ParentString, SepType, junctionVariableDataSource, JctTypeDataSource, ScenarioNa
 
         ' The parent's field 66 is cut the same way. If it does not fit or its length is 0, the
         ' parent field is flagged with -1 and the cursor moves one character.
-        If ParentPipeBundle > 0 And ParentPos + ParentPipeBundle - 1 <= ParentString.Length Then
-            ParentField = ParentString.Substring(ParentPos - 1, ParentPipeBundle)
-            ParentPos = ParentPos + ParentPipeBundle + 1
+        If ParentCount > 0 And ParentPos + ParentCount - 1 <= ParentString.Length Then
+            ParentField = ParentString.Substring(ParentPos - 1, ParentCount)
+            ParentPos = ParentPos + ParentCount + 1
         Else
             NumParentValues = -1
             ParentField = ""
