@@ -39,7 +39,7 @@ Partial Module Optimization_Mod
         Dim PipeNum As Integer
         'New variable added to pass in the objtype, to be norm'd by strings
         Dim OBJTYPE As ComponentData.objtypesEnum
-        Dim denotedSuperelem As String
+        Dim RefersToName As String
         Dim passeddia As Single
         'Case 594: Fix pass to CheckUniquePipeCost.
         Dim IsMissingDiameter As Boolean
@@ -65,7 +65,7 @@ Partial Module Optimization_Mod
         PadString = Space(5)
         'Norm'd string creation
         OBJTYPE = ComponentData.objtypesEnum.objtypePipe
-        denotedSuperelem = ""
+        RefersToName = ""
         passeddia = 0 'Passing 0 will force use of true diameter
         IsMissingDiameter = False
         ' At level 4 and above, every discrete size of each size range in use is checked, not only
@@ -87,9 +87,9 @@ Partial Module Optimization_Mod
                             UPIndex = PipeSizeRange(PSR).DiscreteSizeList(u).UniquePipeIndex
                             'Calls now norm a string for pipes and pass to CheckUniquePipeCost
                             OBJTYPE = ComponentData.objtypesEnum.objtypePipe
-                            denotedSuperelem = ""
+                            RefersToName = ""
                             passeddia = 0 'Passing 0 will force use of true diameter
-                            CheckUniquePipeCost(UPIndex, NumNoCostMats, NoCostText, OBJTYPE, denotedSuperelem, passeddia, IsMissingDiameter)
+                            CheckUniquePipeCost(UPIndex, NumNoCostMats, NoCostText, OBJTYPE, RefersToName, passeddia, IsMissingDiameter)
                             If NumNoCostMats > 0 Then
                                 'Don't auto-add these to the lists to deactivate. We don't know if user will want us to
                                 'deactivate pipes with multiple possible diameters for a size range if a material/size combination is lacking cost data.
@@ -120,10 +120,10 @@ Partial Module Optimization_Mod
             If ((PipeObj(ListIndex).OptimizeFlag = SysCADConsts.OptimizeFlagEnum.Optimizable Or PipeObj(ListIndex).OptimizeFlag = SysCADConsts.OptimizeFlagEnum.IsDesignVariable) Or OptimizationData.OptimizeLevel = 2) Then
                 UPIndex = PipeObj(ListIndex).UniquePipeIndex
                 OBJTYPE = ComponentData.objtypesEnum.objtypePipe
-                denotedSuperelem = ""
+                RefersToName = ""
                 passeddia = 0 'Passing 0 will force use of true diameter
                 IsMissingDiameter = False
-                CheckUniquePipeCost(UPIndex, NumNoCostMats, NoCostText, OBJTYPE, denotedSuperelem, passeddia, IsMissingDiameter)
+                CheckUniquePipeCost(UPIndex, NumNoCostMats, NoCostText, OBJTYPE, RefersToName, passeddia, IsMissingDiameter)
 
                 If NumNoCostMats > 0 Then
                     NumberOfNoCostPipes = NumberOfNoCostPipes + 1
