@@ -262,7 +262,7 @@ Partial Friend Class AS_SolutionMethodUC
         End With
     End Sub
 
-    Private Sub OPT_FlowToleranceType_Both_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_FlowToleranceType_Either.CheckedChanged
+    Private Sub OPT_FlowToleranceType_Either_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_FlowToleranceType_Either.CheckedChanged
         CMB_Flowrate_AbsToleranceUnits.Enabled = True
         TXT_Flowrate_Tolerance_Relative.Enabled = True
         LBL_Flowrate_Tolerance_Relative.Enabled = True
@@ -273,7 +273,7 @@ Partial Friend Class AS_SolutionMethodUC
         End With
     End Sub
 
-    Private Sub OPT_FlowToleranceType_Either_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_FlowToleranceType_Both.CheckedChanged
+    Private Sub OPT_FlowToleranceType_Both_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_FlowToleranceType_Both.CheckedChanged
         CMB_Flowrate_AbsToleranceUnits.Enabled = True
         TXT_Flowrate_Tolerance_Relative.Enabled = True
         LBL_Flowrate_Tolerance_Relative.Enabled = True
@@ -392,7 +392,7 @@ Partial Friend Class AS_SolutionMethodUC
     ''' <summary>
     ''' There is no Checked test, so this also runs when the option is being cleared.
     ''' </summary>
-    Private Sub OPT_IncrementType_Segment_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_IncrementType_NumSegment.CheckedChanged
+    Private Sub OPT_IncrementType_NumSegment_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_IncrementType_NumSegment.CheckedChanged
         CMB_LengthUnits.BindStart()
         CMB_LengthUnits.BindEnd()
         CMB_LengthUnits.Enabled = False

@@ -709,7 +709,7 @@ Partial Friend Class AS_ToleranceUC
         ValidateControlInputs(Nothing, Nothing)
     End Sub
 
-    Private Sub OPT_FlowToleranceType_Both_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_FlowToleranceType_Either.CheckedChanged
+    Private Sub OPT_FlowToleranceType_Either_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_FlowToleranceType_Either.CheckedChanged
         CMB_Flowrate_AbsToleranceUnits.Enabled = True
         TXT_Flowrate_Tolerance_Relative.Enabled = True
         LBL_Flowrate_Tolerance_Relative.Enabled = True
@@ -721,7 +721,7 @@ Partial Friend Class AS_ToleranceUC
         ValidateControlInputs(Nothing, Nothing)
     End Sub
 
-    Private Sub OPT_FlowToleranceType_Either_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_FlowToleranceType_Both.CheckedChanged
+    Private Sub OPT_FlowToleranceType_Both_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_FlowToleranceType_Both.CheckedChanged
         CMB_Flowrate_AbsToleranceUnits.Enabled = True
         TXT_Flowrate_Tolerance_Relative.Enabled = True
         LBL_Flowrate_Tolerance_Relative.Enabled = True
