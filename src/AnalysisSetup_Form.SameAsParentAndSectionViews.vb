@@ -329,7 +329,7 @@ Partial Public Class AnalysisSetup_Form
     ''' The timer runs only while the toggle is on. Calling Start on a running Windows Forms timer
     ''' or Stop on a stopped one leaves it as it was, so repeated toggles need no guard.
     ''' </summary>
-    Private Sub TOG_ShowColors_Toggled(sender As Object, e As EventArgs) Handles TOG_AutoTransfer.Toggled
+    Private Sub TOG_AutoTransfer_Toggled(sender As Object, e As EventArgs) Handles TOG_AutoTransfer.Toggled
 
         If Not TOG_AutoTransfer.IsOn Then
             TIM_RefreshStatus.Stop()

@@ -457,7 +457,7 @@ Friend Class AnnotationMgr_Form
         End If
     End Sub
 
-    Private Sub tbClose_NodeChanged(sender As Object, e As DevExpress.XtraTreeList.NodeChangedEventArgs) Handles TreeList_Annotations.NodeChanged
+    Private Sub TreeList_Annotations_NodeChanged(sender As Object, e As DevExpress.XtraTreeList.NodeChangedEventArgs) Handles TreeList_Annotations.NodeChanged
     End Sub
 
     ''' <summary>

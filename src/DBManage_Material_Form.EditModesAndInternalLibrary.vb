@@ -37,7 +37,7 @@ Partial Friend Class DBManage_Material_Form
 
 #Region "Event Handlers"
 	'UPGRADE_WARNING: Event handler delegate signatures have changed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?ClickedID="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
-	Private Sub CHK_HideInternalLibrary_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CHK_ShowInternalLibrary.CheckedChanged
+	Private Sub CHK_ShowInternalLibrary_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CHK_ShowInternalLibrary.CheckedChanged
 		' Changes made while the form is hidden, such as setting the initial check state, do not
 		' trigger a reload.
 		If Not Me.Visible Then Return

@@ -483,7 +483,7 @@ Partial Class GlobalEdit_Pipe_Form
         LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_Pipes, MaxPipeIndex, "Selected:")
     End Sub
 
-    Private Sub GRD_SpecificJctChanges_MouseClick(sender As Object, e As MouseEventArgs) Handles GRD_SpecificPipeChanges.MouseClick
+    Private Sub GRD_SpecificPipeChanges_MouseClick(sender As Object, e As MouseEventArgs) Handles GRD_SpecificPipeChanges.MouseClick
         ' Step four is checked after each grid click because a click may change a parameter check.
         GridClickCheck(GRD_SpecificPipeChanges)
         CheckForStepFour()

@@ -575,12 +575,12 @@ Partial Friend Class GraphData_Form
         End If
     End Sub
 
-    Private Sub TVW_PipeSections_DblClick(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles TVW_TransientPipeSelect.NodeMouseDoubleClick
+    Private Sub TVW_TransientPipeSelect_NodeMouseDoubleClick(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles TVW_TransientPipeSelect.NodeMouseDoubleClick
         BTN_AddPipe_Click(btn_TransientPipeSelectAddPipe, New System.EventArgs())
     End Sub
 
 
-    Private Sub TVW_PipeSections_NodeClick(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.TreeViewEventArgs) Handles TVW_TransientPipeSelect.AfterSelect
+    Private Sub TVW_TransientPipeSelect_AfterSelect(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.TreeViewEventArgs) Handles TVW_TransientPipeSelect.AfterSelect
         lst_TransientPipeSections.SelectedIndex = -1
         ' Every node Tag must be a string of at least two characters, because Substring(0, 2)
         ' throws on a shorter one.

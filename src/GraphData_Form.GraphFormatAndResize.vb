@@ -127,7 +127,7 @@ Partial Class GraphData_Form
             Next
         End If
     End Sub
-    Private Sub tab_Forces_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles tab_PvS.MouseMove
+    Private Sub tab_PvS_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles tab_PvS.MouseMove
 
     End Sub
     Private Sub tab_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles tab_PvS.Paint, tab_SystemCurve.Paint, tab_TransientPipe.Paint, tab_TransientJct.Paint, tab_Profile.Paint, tab_Gradeline.Paint, tab_Solutions.Paint, tab_XTS.Paint, tab_SlurrySystem.Paint, tab_Forces.Paint, tab_PFA.Paint

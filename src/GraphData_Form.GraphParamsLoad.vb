@@ -921,7 +921,7 @@ Partial Friend Class GraphData_Form
                     cmb_XTSTypes.RENVEVIAListSetSelectedItem(DataGraphSet.PathType, True)
                     ' The types handler is called directly so the object list matches the
                     ' restored type before the saved objects are checked.
-                    LST_TransientXTSTypes_SelectedIndexChanged(Nothing, Nothing)
+                    cmb_XTSTypes_SelectedIndexChanged(Nothing, Nothing)
 
                     'Objects
                     'Deselect all Objects.

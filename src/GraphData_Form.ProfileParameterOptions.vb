@@ -478,7 +478,7 @@ Partial Class GraphData_Form
     ''' <summary>
     ''' Swaps between the pipe list (index 0) and the path grid (index 1) for gradeline graphs.
     ''' </summary>
-    Private Sub OPT_GradelinePath_MultiplePaths_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_GradelinePathType.SelectedIndexChanged
+    Private Sub cmb_GradelinePathType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_GradelinePathType.SelectedIndexChanged
 
         ' Index 1 shows the path grid. The workspace and special buttons exist only for the pipe
         ' list, so they are hidden.

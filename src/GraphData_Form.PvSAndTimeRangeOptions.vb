@@ -132,7 +132,7 @@ Partial Class GraphData_Form
         ValidateMe()
     End Sub
 
-    Private Sub OPT_FlowTypeSystem_Mass_CheckedChanged(sender As Object, e As EventArgs) Handles cmb_SystemFlowType.SelectedIndexChanged
+    Private Sub cmb_SystemFlowType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_SystemFlowType.SelectedIndexChanged
 
         If cmb_SystemFlowType.SelectedIndex = 1 Then
             Load_MassFlowRate_Units(cmb_SystemXUnits)
@@ -155,7 +155,7 @@ Partial Class GraphData_Form
 
     End Sub
 
-    Private Sub OPT_PressureTypeSystem_Head_CheckedChanged(sender As Object, e As EventArgs) Handles cmb_SystemPressureType.SelectedIndexChanged
+    Private Sub cmb_SystemPressureType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_SystemPressureType.SelectedIndexChanged
 
 
         If cmb_SystemPressureType.SelectedIndex = 0 Then

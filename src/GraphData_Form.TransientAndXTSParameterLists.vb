@@ -313,7 +313,7 @@ Partial Friend Class GraphData_Form
     ''' Rebuilds the XTS parameter tree, the Y and Y2 parameter lists and their units whenever the
     ''' component type changes.
     ''' </summary>
-    Private Sub LST_TransientXTSTypes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmb_XTSTypes.SelectedIndexChanged
+    Private Sub cmb_XTSTypes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmb_XTSTypes.SelectedIndexChanged
         Dim Index As Integer
         Dim NmText As String
         Dim ComponentType As ComponentData.objtypesEnum

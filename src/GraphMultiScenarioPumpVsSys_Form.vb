@@ -587,7 +587,7 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
     Private Sub tbCorrected_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbCorrected.Click
         Call CheckTag(clCorrected, tbCorrected.CheckState)
     End Sub
-    Private Sub tbPump_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbIndividual.Click
+    Private Sub tbIndividual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbIndividual.Click
         Call CheckTag(clPump, tbIndividual.CheckState)
     End Sub
     Private Sub tbFull_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbFull.Click
@@ -952,7 +952,7 @@ Friend Class GraphMultiScenarioPumpVsSys_Form
         Me.Close()
     End Sub
 
-    Private Sub mnuGenerateToCSVFile_Click(sender As Object, e As EventArgs) Handles mnuGenerateAndExcel.Click
+    Private Sub mnuGenerateAndExcel_Click(sender As Object, e As EventArgs) Handles mnuGenerateAndExcel.Click
         UpdateGraphs()
         Export()
         System.GC.Collect()

@@ -399,7 +399,7 @@ Partial Friend Class Graph_UC
 
     End Sub
 
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblAnimation.MouseDown
+    Private Sub lblAnimation_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblAnimation.MouseDown
         If e.Button = MouseButtons.Left Then
             drag = True
             ' The grab offset inside the label is stored so that moving by e.X - mousex keeps that

@@ -206,7 +206,7 @@ Partial Module Graphics
     End Sub
 
 
-    Private Sub RunTestsBackgroundWorker_RunWorkerCompleted() Handles TeeWyeAutoOrientBackgroundWorker.RunWorkerCompleted
+    Private Sub TeeWyeAutoOrientBackgroundWorker_RunWorkerCompleted() Handles TeeWyeAutoOrientBackgroundWorker.RunWorkerCompleted
 
         ' Runs after every DoWork, including the early exits.
         SetModelDefinedStatus(0, True)

@@ -13,7 +13,7 @@ Friend Class MDIControlsGraph_UC
         Me.Splitter1.BackColor = FORMMDI.MDIBackColorLight
     End Sub
 
-    Private Sub GroupControl1_CustomButtonClick(sender As Object, e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs) Handles gp1.CustomButtonClick
+    Private Sub gp1_CustomButtonClick(sender As Object, e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs) Handles gp1.CustomButtonClick
         If e.Button.Properties.Tag = "Fly" Then
             ' The caption text doubles as the state flag, so it must match the strings set in
             ' ShowFormatting and the Resize handler exactly.

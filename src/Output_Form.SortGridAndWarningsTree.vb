@@ -384,7 +384,7 @@ Partial Friend Class Output_Form
 
     End Sub
 
-    Private Sub AftLabelPoweredBy1_ItemClick(sender As Object, e As ItemClickEventArgs) Handles RenveviaLabelPoweredBy1.ItemClick
+    Private Sub RenveviaLabelPoweredBy1_ItemClick(sender As Object, e As ItemClickEventArgs) Handles RenveviaLabelPoweredBy1.ItemClick
         ' The page opens in the default browser through the shell.
         Process.Start("https://www.vendor.example/products/fathom")
 

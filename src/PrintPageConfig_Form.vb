@@ -225,7 +225,7 @@ Friend Class PrintPageConfig_Form
 
     End Sub
 
-    Private Sub TrackBar2_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbBoxHeight.ValueChanged
+    Private Sub tbBoxHeight_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbBoxHeight.ValueChanged
         If Not Loaded Then Exit Sub
         config.BoxHeight = tbBoxHeight.Value
         Me.lblBoxHeight.Text = tbBoxHeight.Value

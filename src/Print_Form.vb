@@ -481,7 +481,7 @@ Partial Friend Class Print_Form
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub cmb_Title_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ts_opt.Click
+    Private Sub ts_opt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ts_opt.Click
 
         If loaded = False Then Exit Sub
         Dim printConig As New PrintPageConfig_Form

@@ -426,7 +426,7 @@ Friend Class SelectScenario_Form
     ''' while DisableCurrent is set, it is checked again, so the current scenario always stays
     ''' selected.
     ''' </summary>
-    Private Sub frmgrdBeforeEdit(sender As Object, e As RowColEventArgs) Handles GRD_SelectScenarios.AfterEdit
+    Private Sub GRD_SelectScenarios_AfterEdit(sender As Object, e As RowColEventArgs) Handles GRD_SelectScenarios.AfterEdit
         If DisableCurrent Then
             If GRD_SelectScenarios.RowData(e.Row) = ScenarioMgr.CurrentNumber Then
                 GRD_SelectScenarios.Cell(CellPropertySettings.flexcpChecked, e.Row, 0) = CellCheckedSettings.flexChecked

@@ -1773,11 +1773,11 @@ Friend Class SizingCandidateSets_UC
 
     End Sub
 
-    Private Sub DropDownButton1_ArrowButtonClick(sender As Object, e As EventArgs) Handles BTN_AssignSet.ArrowButtonClick
+    Private Sub BTN_AssignSet_ArrowButtonClick(sender As Object, e As EventArgs) Handles BTN_AssignSet.ArrowButtonClick
         ShowAssignCandSetButtonMenu()
     End Sub
 
-    Private Sub DropDownButton1_Click(sender As Object, e As EventArgs) Handles BTN_AssignSet.Click
+    Private Sub BTN_AssignSet_Click(sender As Object, e As EventArgs) Handles BTN_AssignSet.Click
         ShowAssignCandSetButtonMenu()
     End Sub
 

@@ -280,7 +280,7 @@ Partial Friend Class Spray_Form
 
     End Sub
 
-    Private Sub GRD_HeatRateConstants_Validate(ByVal sender As C1.Win.C1FlexGrid.C1FlexGrid, ByVal E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_Constants.OwnerDrawCell
+    Private Sub GRD_Constants_OwnerDrawCell(ByVal sender As C1.Win.C1FlexGrid.C1FlexGrid, ByVal E As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles GRD_Constants.OwnerDrawCell
 
         Dim cellValue As String = sender.GetData(E.Row, E.Col)
 

@@ -706,7 +706,7 @@ Partial Friend Class StartupControl_Form
 
     End Sub
 
-    Private Sub BTN__Click(sender As System.Object, e As System.EventArgs) Handles BTN_LoadUnitCSV.Click
+    Private Sub BTN_LoadUnitCSV_Click(sender As System.Object, e As System.EventArgs) Handles BTN_LoadUnitCSV.Click
 
         Dim DR As DialogResult = Common_Mod.DisplayOpenFileDialog("Load Custom Unit Name List", "CSV (*.csv)|*.csv", "csv", "", Nothing, Nothing)
         ' Only on OK. The chosen path is then read from FORMMDI.CMDialogOpen.

@@ -344,7 +344,7 @@ Friend Class TransEventManager_Form
 
     End Sub
 
-    Private Sub EventMultiCondition_UC21_SelectedNodeChanged(ByVal node As DevExpress.XtraTreeList.Nodes.TreeListNode) Handles EventMultiCondition_UCTree.SelectedNodeChanged
+    Private Sub EventMultiCondition_UCTree_SelectedNodeChanged(ByVal node As DevExpress.XtraTreeList.Nodes.TreeListNode) Handles EventMultiCondition_UCTree.SelectedNodeChanged
 
         ' Every menu item except mAddMulti is switched off first, then enabled again according to
         ' the level of the node. Level 0 is a multi-condition event. Level 1 removes all its

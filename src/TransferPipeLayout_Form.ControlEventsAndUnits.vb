@@ -242,7 +242,7 @@ Partial Friend Class TransferPipeLayout_Form
         CheckSelections()
     End Sub
 
-    Private Sub AftButtonSplit1_Click(sender As Object, e As EventArgs) Handles RenveviaButtonSplit1.Click
+    Private Sub RenveviaButtonSplit1_Click(sender As Object, e As EventArgs) Handles RenveviaButtonSplit1.Click
         For i As Integer = 1 To grdPCFObjects.Rows - 1
             grdPCFObjects.Cell(CellPropertySettings.flexcpChecked, i, 0) = CellCheckedSettings.flexChecked
         Next
@@ -418,12 +418,12 @@ Partial Friend Class TransferPipeLayout_Form
         NVB_Status.EndUpdate()
     End Sub
 
-    Private Sub NavBarControl1_GroupCollapsed(ByVal sender As Object, ByVal e As DevExpress.XtraNavBar.NavBarGroupEventArgs) Handles NVB_Status.GroupCollapsed
+    Private Sub NVB_Status_GroupCollapsed(ByVal sender As Object, ByVal e As DevExpress.XtraNavBar.NavBarGroupEventArgs) Handles NVB_Status.GroupCollapsed
         If SuppressNavGroupResize Then Exit Sub
         SetStatusGroupHeights()
     End Sub
 
-    Private Sub NavBarControl1_GroupExpanded(ByVal sender As Object, ByVal e As DevExpress.XtraNavBar.NavBarGroupEventArgs) Handles NVB_Status.GroupExpanded
+    Private Sub NVB_Status_GroupExpanded(ByVal sender As Object, ByVal e As DevExpress.XtraNavBar.NavBarGroupEventArgs) Handles NVB_Status.GroupExpanded
         If SuppressNavGroupResize Then Exit Sub
         SetStatusGroupHeights()
     End Sub

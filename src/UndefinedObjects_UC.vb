@@ -325,11 +325,11 @@ Friend Class UndefinedObjects_UC
         NVB_Status.EndUpdate()
 
     End Sub
-    Private Sub NavBarControl1_ActiveGroupChanged(ByVal sender As Object, ByVal e As NavBarGroupEventArgs) Handles NVB_Status.ActiveGroupChanged
+    Private Sub NVB_Status_ActiveGroupChanged(ByVal sender As Object, ByVal e As NavBarGroupEventArgs) Handles NVB_Status.ActiveGroupChanged
         ' Activating a group toggles its expansion instead of leaving it as the single open group.
         e.Group.Expanded = Not e.Group.Expanded
     End Sub
-    Private Sub NavBarControl1_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles NVB_Status.MouseDown
+    Private Sub NVB_Status_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles NVB_Status.MouseDown
         Dim info As NavBarHitInfo
         Dim nv As NavBarControl = NVB_Status
         info = nv.CalcHitInfo(e.Location)
@@ -338,11 +338,11 @@ Friend Class UndefinedObjects_UC
             info.Group.Expanded = Not info.Group.Expanded
         End If
     End Sub
-    Private Sub NavBarControl1_GroupCollapsed(ByVal sender As Object, ByVal e As NavBarGroupEventArgs) Handles NVB_Status.GroupCollapsed
+    Private Sub NVB_Status_GroupCollapsed(ByVal sender As Object, ByVal e As NavBarGroupEventArgs) Handles NVB_Status.GroupCollapsed
         If SuppressNavGroupResize Then : Exit Sub : End If
         SetStatusGroupHeights()
     End Sub
-    Private Sub NavBarControl1_GroupExpanded(ByVal sender As Object, ByVal e As NavBarGroupEventArgs) Handles NVB_Status.GroupExpanded
+    Private Sub NVB_Status_GroupExpanded(ByVal sender As Object, ByVal e As NavBarGroupEventArgs) Handles NVB_Status.GroupExpanded
         If SuppressNavGroupResize Then : Exit Sub : End If
         SetStatusGroupHeights()
     End Sub

@@ -74,7 +74,7 @@ Partial Friend Class Valve_Form
     '================================================================================================
     'Allows numeric input in the Loss/Cv coefficient text box.  Letters and special keys not allowed.
     '================================================================================================
-    Private Sub TXT_Loss_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TXT_LengthVal.KeyPress
+    Private Sub TXT_LengthVal_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TXT_LengthVal.KeyPress
 
         Dim KeyAscii As Integer = Convert.ToInt32(eventArgs.KeyChar)
 

@@ -160,7 +160,7 @@ Public Class WorkspaceLayers_DesignAlert_UC
         GRD_DAViolations.Focus()
 
     End Sub
-    Private Sub GRD_PipeSelections_MouseEnterCell(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_DAViolations.MouseEnterCell
+    Private Sub GRD_DAViolations_MouseEnterCell(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_DAViolations.MouseEnterCell
         ' Remembered so MouseDown can use the row under the pointer. Row 0, the header, is
         ' excluded there.
         MouseRow_Differences = e.Row
@@ -173,7 +173,7 @@ Public Class WorkspaceLayers_DesignAlert_UC
             SetSelectedRowsHighlight()
         End If
     End Sub
-    Private Sub LST_Differences_SelectedValueChanged(sender As Object, e As System.EventArgs) Handles GRD_DAViolations.Click
+    Private Sub GRD_DAViolations_Click(sender As Object, e As System.EventArgs) Handles GRD_DAViolations.Click
         Dim NewRow As Integer = GRD_DAViolations.Selection.r1
         ' Placeholder rows select nothing.
         If NewRow > 0 AndAlso (GRD_DAViolations.TextMatrix(NewRow, 0) = "None" Or

@@ -299,10 +299,10 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
     End Sub
 
 
-    Private Sub GRD_PipeResults_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles GRD_AvailableParameters.MouseEnter
+    Private Sub GRD_AvailableParameters_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles GRD_AvailableParameters.MouseEnter
 
     End Sub
-    Private Sub GRD_PipeResults_BeforeMouseDown(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.BeforeMouseDownEventArgs) Handles GRD_AvailableParameters.BeforeMouseDown
+    Private Sub GRD_AvailableParameters_BeforeMouseDown(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.BeforeMouseDownEventArgs) Handles GRD_AvailableParameters.BeforeMouseDown
 
         ' MouseRow_AvailableParams still holds the row last entered by the mouse. The collapsed
         ' state is saved before the click so Click can tell whether the click toggled the outline.
@@ -311,7 +311,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         MouseY_PipeResults = e.Y
 
     End Sub
-    Private Sub GRD_PipeResults_MouseEnterCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AvailableParameters.MouseEnterCell
+    Private Sub GRD_AvailableParameters_MouseEnterCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AvailableParameters.MouseEnterCell
 
         ' The hint is reset and the timer restarted only when the mouse moves to a new row. Moving
         ' across columns of the same row keeps the pending tooltip.
@@ -331,7 +331,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         MouseCol_AvailableParams = e.Col
         MouseRow_AvailableParams = e.Row
     End Sub
-    Private Sub GRD_PipeResults_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GRD_AvailableParameters.Click
+    Private Sub GRD_AvailableParameters_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GRD_AvailableParameters.Click
 
         If Not GridClickedInValidRegion(GRD_AvailableParameters, MouseX_PipeResults, MouseY_PipeResults) Then Exit Sub
 
@@ -343,7 +343,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         End If
 
     End Sub
-    Private Sub GRD_PipeResults_SelChange(ByVal sender As Object, ByVal e As EventArgs) Handles GRD_AvailableParameters.SelChange
+    Private Sub GRD_AvailableParameters_SelChange(ByVal sender As Object, ByVal e As EventArgs) Handles GRD_AvailableParameters.SelChange
         ' Selection changes raised while the grids are being filled are ignored.
         If LoadFlag Then Exit Sub
 
@@ -541,7 +541,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         Return NumObjType
 
     End Function
-    Private Sub GRD_PipeResults_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_AvailableParameters.MouseWheel
+    Private Sub GRD_AvailableParameters_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_AvailableParameters.MouseWheel
         ' tempfix 6.30.09 due to comp bug in old c1flexgrid
         With GRD_AvailableParameters
             ' Scrolls five rows per wheel notch, upward only when not at the top and downward only

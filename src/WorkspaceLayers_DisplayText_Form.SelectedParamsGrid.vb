@@ -11,7 +11,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
     ''' Only column 2 (Display Units) gets a unit drop-down, and column 0 stays editable. Every
     ''' other column, and the header row, has its edit cancelled.
     ''' </summary>
-    Private Sub GRD_PipeSelections_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SelectedParameters.BeforeEdit
+    Private Sub GRD_SelectedParameters_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SelectedParameters.BeforeEdit
         'Only allow edits on the Display Units column (2)
 
         Dim GridObject As C1FlexGrid = sender
@@ -185,10 +185,10 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         SelectedParametersChanged()
     End Sub
 
-    Private Sub GRD_PipeSelections_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRD_SelectedParameters.MouseEnter
+    Private Sub GRD_SelectedParameters_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRD_SelectedParameters.MouseEnter
     End Sub
 
-    Private Sub GRD_PipeSelections_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRD_SelectedParameters.Click
+    Private Sub GRD_SelectedParameters_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRD_SelectedParameters.Click
 
         ' Click does not say which button was pressed, so MouseDown records a right click for this
         ' handler.
@@ -197,7 +197,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         End If
     End Sub
 
-    Private Sub GRD_PipeSelections_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GRD_SelectedParameters.KeyDown
+    Private Sub GRD_SelectedParameters_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GRD_SelectedParameters.KeyDown
         If e.Control Then
             CtrlPressed = True
         ElseIf e.KeyCode = Keys.ShiftKey Then
@@ -205,7 +205,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         End If
     End Sub
 
-    Private Sub GRD_PipeSelections_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GRD_SelectedParameters.KeyUp
+    Private Sub GRD_SelectedParameters_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GRD_SelectedParameters.KeyUp
         ' Any key release clears both modifier flags, whichever key it was.
         CtrlPressed = False
         ShiftPressed = False
@@ -216,7 +216,7 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
         ShiftPressed = False
     End Sub
 
-    Private Sub GRD_PipeSelections_MouseEnterCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SelectedParameters.MouseEnterCell
+    Private Sub GRD_SelectedParameters_MouseEnterCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SelectedParameters.MouseEnterCell
 
         If Not (e.Row = MouseRow_Selections AndAlso TTGrid Is GRD_SelectedParameters) Then
             'stop timer when mouse enters a different cell

@@ -398,7 +398,7 @@ Public Class WorkspaceLayers_ScenarioComparison_UC
     ''' Only the hint is hidden here. The flyout opened on hover stays open until an outer click or
     ''' the control's MouseEnter.
     ''' </summary>
-    Private Sub PIC_UserDefined_MouseLeave(sender As Object, e As EventArgs) Handles PIC_GridInfo.MouseLeave
+    Private Sub PIC_GridInfo_MouseLeave(sender As Object, e As EventArgs) Handles PIC_GridInfo.MouseLeave
         TTController.HideHint()
     End Sub
 
@@ -512,7 +512,7 @@ Public Class WorkspaceLayers_ScenarioComparison_UC
     ''' Column 0 holds text like "P12". The tag is the text after the letter. Pipes are passed to
     ''' SelectObjectGraphics as negative indices and junctions as positive ones.
     ''' </summary>
-    Private Sub LST_Differences_SelectedValueChanged(sender As Object, e As EventArgs) Handles GRD_Differences.Click
+    Private Sub GRD_Differences_Click(sender As Object, e As EventArgs) Handles GRD_Differences.Click
         Dim ObjectTag As String
         Dim ObjectIndex As Integer
 
@@ -548,7 +548,7 @@ Public Class WorkspaceLayers_ScenarioComparison_UC
         End With
     End Sub
 
-    Private Sub GRD_PipeSelections_MouseEnterCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Differences.MouseEnterCell
+    Private Sub GRD_Differences_MouseEnterCell(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Differences.MouseEnterCell
         MouseRow_Differences = e.Row
     End Sub
 

@@ -623,7 +623,7 @@ Partial Class Workspace_Form
     Private Sub DiagramWS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramWS.Click
     End Sub
 
-    Private Sub chk_PrinterAutoPrintArea_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_PrinterUserDefinedPrintArea.CheckedChanged
+    Private Sub chk_PrinterUserDefinedPrintArea_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_PrinterUserDefinedPrintArea.CheckedChanged
         ' A user-defined print area and automatic sizing are mutually exclusive.
         DiagramWS.PrintAreaSizer.AutoSize = Not chk_PrinterUserDefinedPrintArea.Checked
         SavePrinterPageSettings()

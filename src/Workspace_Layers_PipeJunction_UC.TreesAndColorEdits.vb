@@ -342,7 +342,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         SettingsSave(False)
 
     End Sub
-    Private Sub ColorEdit2_CustomDisplayText(sender As Object, e As DevExpress.XtraEditors.Controls.CustomDisplayTextEventArgs) Handles clr_PipeColorHeader.CustomDisplayText
+    Private Sub clr_PipeColorHeader_CustomDisplayText(sender As Object, e As DevExpress.XtraEditors.Controls.CustomDisplayTextEventArgs) Handles clr_PipeColorHeader.CustomDisplayText
         e.DisplayText = ""
     End Sub
     Private Sub RepositoryItemColorEdit2_CustomDisplayText(sender As Object, e As DevExpress.XtraEditors.Controls.CustomDisplayTextEventArgs) Handles RepositoryItemColorEdit2.CustomDisplayText
