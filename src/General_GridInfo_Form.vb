@@ -124,13 +124,13 @@ Public Class General_GridInfo_Form
             Dim HasDownstreamElev As Boolean = False
             ' For JctType 2 the elevation test uses JTank.DepthUnits; every other type uses
             ' ElevationUnits. Both ends must pass before the grid is built.
-            If JctObj(PipeObj(WorkingPipeIndex).UpstreamJctIndex).JctType = 2 Then
+            If JctObj(PipeObj(WorkingPipeIndex).UpstreamJctIndex).JctType = JunctionTypeEnum.TANK Then
                 If UnitsExist(JctObj(PipeObj(WorkingPipeIndex).UpstreamJctIndex).JTank.DepthUnits) Then HasUpstreamElev = True
             Else
                 If UnitsExist(JctObj(PipeObj(WorkingPipeIndex).UpstreamJctIndex).ElevationUnits) Then HasUpstreamElev = True
             End If
 
-            If JctObj(PipeObj(WorkingPipeIndex).DownstreamJctIndex).JctType = 2 Then
+            If JctObj(PipeObj(WorkingPipeIndex).DownstreamJctIndex).JctType = JunctionTypeEnum.TANK Then
                 If UnitsExist(JctObj(PipeObj(WorkingPipeIndex).DownstreamJctIndex).JTank.DepthUnits) Then HasDownstreamElev = True
             Else
                 If UnitsExist(JctObj(PipeObj(WorkingPipeIndex).DownstreamJctIndex).ElevationUnits) Then HasDownstreamElev = True
@@ -433,22 +433,22 @@ Public Class General_GridInfo_Form
 
                     ' A 4-column file has no "Split At" column, so every column index shifts left
                     ' by one and every row imports unchecked.
-                    Dim weirOffset As Integer = If(headerRow.Length <> 5, 1, 0)
+                    Dim ColumnOffset As Integer = If(headerRow.Length <> 5, 1, 0)
                     Dim hasSegVariation As Boolean = False
 
-                    For dator As Integer = 1 To lines.Length - 1
-                        Dim currentLine() As String = lines(dator).Split(","c)
-                        newSegLen = CSng(currentLine(SplitIntElvCol.SegLength - weirOffset))
+                    For LineIndex As Integer = 1 To lines.Length - 1
+                        Dim currentLine() As String = lines(LineIndex).Split(","c)
+                        newSegLen = CSng(currentLine(SplitIntElvCol.SegLength - ColumnOffset))
                         ' Total lengths are rebuilt by summing segment lengths. The file's Total
                         ' Length field is only compared against that sum, and any mismatch sets
                         ' hasSegVariation so the segment values win.
                         newTotalLength += newSegLen
-                        If Not NearRealNumbers(newTotalLength, currentLine(SplitIntElvCol.TotalLength - weirOffset), 0.99999) Then hasSegVariation = True
-                        newElv = CSng(currentLine(SplitIntElvCol.Elevation - weirOffset))
-                        newName = currentLine(SplitIntElvCol.Name - weirOffset)
+                        If Not NearRealNumbers(newTotalLength, currentLine(SplitIntElvCol.TotalLength - ColumnOffset), 0.99999) Then hasSegVariation = True
+                        newElv = CSng(currentLine(SplitIntElvCol.Elevation - ColumnOffset))
+                        newName = currentLine(SplitIntElvCol.Name - ColumnOffset)
                         ' Only "Yes" in the first field (in any case, under Option Compare Text)
                         ' checks a row; any other text leaves it unchecked.
-                        newIsChecked = If(weirOffset = 1, False, If(currentLine(0) = "Yes", True, False))
+                        newIsChecked = If(ColumnOffset = 1, False, If(currentLine(0) = "Yes", True, False))
                         AllTotalLengths.Add(newTotalLength)
                         AllSegLengths.Add(newSegLen)
                         AllElevations.Add(newElv)
@@ -513,7 +513,7 @@ Public Class General_GridInfo_Form
                             SetGridCellAlignment(GRD_Info, TextAlignEnum.CenterCenter, 0, col)
                         Next
 
-                        For dator As Integer = 1 To lines.Length - 1
+                        For LineIndex As Integer = 1 To lines.Length - 1
                             ' Before AddItem, .Rows equals the list index of the row about to be
                             ' added (1 for the first data row), which keeps grid rows aligned with
                             ' the rebuilt lists.
@@ -566,24 +566,24 @@ Public Class General_GridInfo_Form
                         ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End Try
-                    For rator As Integer = 0 To GRD_Info.Rows - 1
+                    For RowIndex As Integer = 0 To GRD_Info.Rows - 1
                         Dim printString As String
 
-                        If rator > 0 Then
+                        If RowIndex > 0 Then
                             ' Data rows write Yes or No for the check state, which is the value
                             ' Import reads back.
-                            printString = If(GRD_Info.GetCellCheck(rator, SplitIntElvCol.SplitOn) = CheckEnum.Checked, "Yes", "No")
+                            printString = If(GRD_Info.GetCellCheck(RowIndex, SplitIntElvCol.SplitOn) = CheckEnum.Checked, "Yes", "No")
                         Else
                             ' The header's first field drops the line break entirely so it reads
                             ' exactly "Split At", which Import requires.
-                            printString = GRD_Info.TextMatrix(rator, 0).Replace(vbNewLine, "")
+                            printString = GRD_Info.TextMatrix(RowIndex, 0).Replace(vbNewLine, "")
                         End If
 
-                        For cutor As Integer = 1 To GRD_Info.Cols - 1
+                        For ColIndex As Integer = 1 To GRD_Info.Cols - 1
                             ' Line breaks become spaces so the two-line headers stay on one line
                             ' and in one field. Import matches the "Total Length" prefix of the
                             ' result.
-                            printString &= "," & GRD_Info.TextMatrix(rator, cutor).Replace(vbNewLine, " ")
+                            printString &= "," & GRD_Info.TextMatrix(RowIndex, ColIndex).Replace(vbNewLine, " ")
                         Next
                         PrintLine(writeFileNumber, printString)
 

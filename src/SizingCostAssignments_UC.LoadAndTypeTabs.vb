@@ -204,7 +204,7 @@ Partial Class SizingCostAssignments_UC
                         ' Type 17 junctions belong to the Comp./Fans tab and type 9 junctions to
                         ' the Control Valves tab. The General Junctions case excludes both, so
                         ' each junction shows on exactly one tab.
-                        If jct.JctType = 17 Then Return True
+                        If jct.JctType = JunctionTypeEnum.PUMP Then Return True
                     End If
                 Next
 
@@ -212,7 +212,7 @@ Partial Class SizingCostAssignments_UC
                 If JctObj Is Nothing Then Return False
                 For Each jct As JunctionCommon In JctObj
                     If jct IsNot Nothing Then
-                        If jct.JctType = 9 Then Return True
+                        If jct.JctType = JunctionTypeEnum.CONTROL_VALVE Then Return True
                     End If
                 Next
 
@@ -223,7 +223,7 @@ Partial Class SizingCostAssignments_UC
                     ' the tab appear.
                     For i As Integer = 1 To JctObj.Length - 1
                         If JctObj(i) IsNot Nothing Then
-                            If Not JctObj(i).JctType = 17 And Not JctObj(i).JctType = 9 Then Return True
+                            If Not JctObj(i).JctType = JunctionTypeEnum.PUMP And Not JctObj(i).JctType = JunctionTypeEnum.CONTROL_VALVE Then Return True
                         End If
                     Next
                 End If

@@ -224,7 +224,7 @@ Partial Module SolveMod
                     If JctIndex > 0 Then
                         ' Type 17 with SpecialConditionSolver = 2 has no velocity head, so it
                         ' reports 0 rather than the computed drop.
-                        If (JctObj(JctIndex).JctType = 17 AndAlso JctObj(JctIndex).SpecialConditionSolver = 2) Then
+                        If (JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(JctIndex).SpecialConditionSolver = 2) Then
                             TempPress = 0
                         Else
                             TempPress = DPStatic_Jct(JctIndex)
@@ -254,7 +254,7 @@ Partial Module SolveMod
                     Call GetJctIndexOrValueFromOutFile(Index, x, OutType, TimeStep, UseOutputFile, JctIndex, TempNumber)
 
                     If JctIndex > 0 Then
-                        If (JctObj(JctIndex).JctType = 17 AndAlso JctObj(JctIndex).SpecialConditionSolver = 2) Then
+                        If (JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(JctIndex).SpecialConditionSolver = 2) Then
                             TempPress = 0                'No dynamic pressure at vert sep
                         Else
                             TempPress = DP_Jct(JctIndex)
@@ -678,7 +678,7 @@ Partial Module SolveMod
                         J2 = JctObj(JctIndex)
                         ' A junction closed by another object reports 0 through-flow. Type 16 with
                         ' exactly two pipes is excluded and goes on to the checks below.
-                        If Not String.IsNullOrEmpty(JctObj(JctIndex).JctClosedBy) And Not (J2.JctType = 16 And J2.NumberOfPipes = 2) Then 'says closed -- add in check for equiv jct
+                        If Not String.IsNullOrEmpty(JctObj(JctIndex).JctClosedBy) And Not (J2.JctType = JunctionTypeEnum.SPRAY And J2.NumberOfPipes = 2) Then 'says closed -- add in check for equiv jct
                             '   Jct is forced closed by another pipe or vert sep,eq jct, the closing of JctPress and JctLink is handled directly
                             '       forcing Jct(jct).PipeClosedStatus   = ForceClosed and Jct(pipe index - for JctLink closed)
                             '   Here, when a Jct is forced closed set to 0
@@ -690,15 +690,15 @@ Partial Module SolveMod
                         'Removes the problem of junction thru flows between zero and 1% close to the answer
                         '   Bug 5340
                         '========================================================================================
-                        ElseIf (J2.JctType = 2 Or J2.JctType = 4) And J2.NumberOfPipes = 2 Then
+                        ElseIf (J2.JctType = JunctionTypeEnum.TANK Or J2.JctType = JunctionTypeEnum.PRESSURE_KNOWN) And J2.NumberOfPipes = 2 Then
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf J2.JctType = 16 And J2.JctEqnNumber > 0 Then
+                        ElseIf J2.JctType = JunctionTypeEnum.SPRAY And J2.JctEqnNumber > 0 Then
                             'the vapor thru flow is being calculated thru the error pipe
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf J2.JctType = 21 And J2.JctEqnNumber > 0 Then
+                        ElseIf J2.JctType = JunctionTypeEnum.RELIEF_VALVE And J2.JctEqnNumber > 0 Then
                             'the vapor thru flow is being calculated thru the error pipe
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf J2.JctType = 1 And J2.NumberOfPipes = 2 And Not JctObj(JctIndex).FlowJct = 0 Then
+                        ElseIf J2.JctType = JunctionTypeEnum.BRANCH And J2.NumberOfPipes = 2 And Not JctObj(JctIndex).FlowJct = 0 Then
                             'if there is flow thru on a 2 pipe control volume the total flow thru is undefined
                             '   - The implicit junction thru flow calculation which attempts to assign the unused portion
                             '     of the total flow to the opposite branch of a control volume is only valid if the
@@ -707,7 +707,7 @@ Partial Module SolveMod
                             '     (jct(junction).jct(juction).FLowJct) because it is an explicit junction thru flow
                             '     (as compared to an implicit jct(junction).pipe(pipe).PLFThruFlow)
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf J2.JctType = 26 And Not JctObj(JctIndex).FlowJct = 0 Then
+                        ElseIf J2.JctType = JunctionTypeEnum.SEPARATOR_JCT And Not JctObj(JctIndex).FlowJct = 0 Then
                             'This now covers multiphase junction total flow thru
                             TempArray(x) = GetSpecialOutputFlags(3, False)
                         Else
@@ -751,7 +751,7 @@ Partial Module SolveMod
                             ' Type 16 takes its sign from the signed pipe index. If the chosen
                             ' pipe is under a special condition and pipe 2 is not, pipe 2 and its
                             ' sign are used instead.
-                            If J2.JctType = 16 Then
+                            If J2.JctType = JunctionTypeEnum.SPRAY Then
                                 SecondPipe = Math.Sign(JctObj(JctIndex).PipeIndexSigned(1)) ' assume it's pipe 1
                                 If PipeObj(TempPipeIndex).SpecialConditionSolver Then
                                     If JctObj(JctIndex).PipeIndex(2) > 0 Then
@@ -894,10 +894,10 @@ Partial Module SolveMod
                         TempArray(x) = FinalKFactor(JctIndex, False)
                         ' For types 9 and 28 a negative K is not reported; it becomes flag 3. A
                         ' type 17 pump of category 4 is also flagged 3.
-                        If (TempArray(x) < 0.0# AndAlso (JctObj(JctIndex).JctType = 9 Or JctObj(JctIndex).JctType = 28)) Then
+                        If (TempArray(x) < 0.0# AndAlso (JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Or JctObj(JctIndex).JctType = JunctionTypeEnum.WEIR)) Then
                             TempArray(x) = GetSpecialOutputFlags(3, False)
                         Else
-                            If (JctObj(JctIndex).JctType = 17 AndAlso JctObj(JctIndex).JPump.PumpCategory = 4) Then
+                            If (JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(JctIndex).JPump.PumpCategory = 4) Then
                                 TempArray(x) = GetSpecialOutputFlags(3, False)
                             End If
                         End If
@@ -1486,9 +1486,9 @@ Partial Module SolveMod
 
                         ' Type 9 gets flag 3. Type 8 with LossType 10 and type 6 with ElbowType 5
                         ' report their stored equivalent length directly.
-                        If JctObj(JctIndex).JctType = 9 Then
+                        If JctObj(JctIndex).JctType = JunctionTypeEnum.CONTROL_VALVE Then
                             TempArray(x) = GetSpecialOutputFlags(3, False)
-                        ElseIf JctObj(JctIndex).JctType = 8 Then
+                        ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.VALVE Then
                             If JctObj(JctIndex).JValve.LossType = 10 Then
                                 TempArray(x) = JctObj(JctIndex).JValve.EquivLengthSolver * ConvertFactor
                             Else
@@ -1511,7 +1511,7 @@ Partial Module SolveMod
                                 End With
                             End If
 
-                        ElseIf JctObj(JctIndex).JctType = 6 Then
+                        ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.ELBOW Then
                             If JctObj(JctIndex).JElbow.ElbowType = 5 Then
                                 TempArray(x) = JctObj(JctIndex).JElbow.EquivLengthSolver * ConvertFactor
                             ElseIf JctObj(JctIndex).JElbow.ElbowType = 4 Then
