@@ -67,9 +67,9 @@ Partial Friend Class JunctionCommon
         AddComboString = "Unspecified"
         Dim ReturnBool As Boolean
         Dim AddReturnBool As Boolean
-        Dim AddBool As Boolean
-        Dim SolverBool As Boolean
-        Dim AddibilityBoola As Boolean
+        Dim MaterialRowAdded As Boolean
+        Dim InstallationRowAdded As Boolean
+        Dim MaintenanceRowAdded As Boolean
         Dim CostBool As Boolean
         Dim MultIndex As Integer
         Dim CostRowNum As Integer
@@ -190,9 +190,9 @@ Partial Friend Class JunctionCommon
                         ' Maintenance group rows the loop added. Any that stay False get a
                         ' "None" row below, so junction types 17 and 9 always show rows 25, 26
                         ' and 27.
-                        AddBool = False
-                        SolverBool = False
-                        AddibilityBoola = False
+                        MaterialRowAdded = False
+                        InstallationRowAdded = False
+                        MaintenanceRowAdded = False
 
 
                         'Changing the cost info so that adds the Max group name for materials, installation, and maintenance
@@ -211,34 +211,34 @@ Partial Friend Class JunctionCommon
                                     Else
                                         AddReturnBool = AddCheckBoxGridRow(GEGrid, "Max " & GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial, False) & " Cost From Group", "None", 0, 25, "", False, "")
                                     End If
-                                    AddBool = True
+                                    MaterialRowAdded = True
                                 Case GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation
                                     If Not EmptyString(mvarMaxCostGroupName(MultIndex)) Then
                                         AddReturnBool = AddCheckBoxGridRow(GEGrid, "Max " & GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation, False) & " Cost From Group", mvarMaxCostGroupName(MultIndex), 0, 26, "", False, "")
                                     Else
                                         AddReturnBool = AddCheckBoxGridRow(GEGrid, "Max " & GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation, False) & " Cost From Group", "None", 0, 26, "", False, "")
                                     End If
-                                    SolverBool = True
+                                    InstallationRowAdded = True
                                 Case GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance
                                     If Not EmptyString(mvarMaxCostGroupName(MultIndex)) Then
                                         AddReturnBool = AddCheckBoxGridRow(GEGrid, "Max " & GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance, False) & " Cost From Group", mvarMaxCostGroupName(MultIndex), 0, 27, "", False, "")
                                     Else
                                         AddReturnBool = AddCheckBoxGridRow(GEGrid, "Max " & GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance, False) & " Cost From Group", "None", 0, 27, "", False, "")
                                     End If
-                                    AddibilityBoola = True
+                                    MaintenanceRowAdded = True
 
                             End Select
                         Next MultIndex
 
                         'filling the empty categories with none selected along with their row number
-                        If AddBool = False Then
+                        If MaterialRowAdded = False Then
                             AddReturnBool = AddCheckBoxGridRow(GEGrid, "Max " & GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaterial, False) & " Cost From Group", "None", 0, 25, "", False, "")
                         End If
-                        If SolverBool = False Then
+                        If InstallationRowAdded = False Then
                             AddReturnBool = AddCheckBoxGridRow(GEGrid, "Max " & GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeInstallation, False) & " Cost From Group", "None", 0, 26, "", False, "")
 
                         End If
-                        If AddibilityBoola = False Then
+                        If MaintenanceRowAdded = False Then
                             AddReturnBool = AddCheckBoxGridRow(GEGrid, "Max " & GetObjectiveCostTypeName(GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance, False) & " Cost From Group", "None", 0, 27, "", False, "")
 
                         End If
