@@ -466,7 +466,7 @@ Partial Module Optimization_Mod
         Dim i As Integer, j As Integer, ipoint As Integer, ivar As Integer
         Dim tal As Long
         Dim AvgLevels As Long
-        Dim GldenGA As Long
+        Dim TotalLevels As Long
 
         If IsGAContinuousTypeMethod() Then
             ReDim ContinuousDesignVariableValue(NumDesignVariables)
@@ -579,22 +579,22 @@ Partial Module Optimization_Mod
                 Next
         End Select
         GAFailed = False
-        GldenGA = 0
+        TotalLevels = 0
         For i = 1 To NumDesignVariables
-            GldenGA += pDVMax(i)
+            TotalLevels += pDVMax(i)
         Next i
 
         'IPRM(1) contains GAPopSize for gaSetParameters call (population size for GA)
         If OptimizationData.GACtrlData(1).ParamVal > 0 Then
             ' Population is the factor times the total levels of all variables. Three variables
             ' with 8 levels each and a factor of 2 give 48.
-            IPRM(1) = NearLong(OptimizationData.GACtrlData(1).ParamVal, True) * GldenGA
+            IPRM(1) = NearLong(OptimizationData.GACtrlData(1).ParamVal, True) * TotalLevels
         Else
             'Set equal to density specified in Pressure Pipe tab, unless default is selected
             If IPRM(1) = 0 Then
                 ' A population already set through IPRM(1) is kept. Only zero falls back to twice
                 ' the total levels.
-                IPRM(1) = 2 * GldenGA
+                IPRM(1) = 2 * TotalLevels
             End If
         End If
         tal = IPRM(1)
