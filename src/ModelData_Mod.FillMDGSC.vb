@@ -13,7 +13,7 @@ Partial Module ModelData_Mod
 		Dim I As Integer
 		Dim PE As Integer
 		Dim V1 As Integer
-        Dim TimpTab As Boolean
+        Dim HasGSCTab As Boolean
 
         Dim SG As Integer
 		Dim AppliedPipeGoalCnt As Integer
@@ -55,14 +55,14 @@ Partial Module ModelData_Mod
 		If GSCManager.SetupSolver(NumberAndName) = False Then Exit Sub
 
 
-		'get TimpTab flag
+		'get HasGSCTab flag
 		If FORMInput.TAB_MDGeneral.TabPages.Contains(FORMInput.TAB_MDGeneral.TabPageFromKey("TAB_GoalSeekControl")) Then
-			TimpTab = True
+			HasGSCTab = True
 		Else
-			TimpTab = False
+			HasGSCTab = False
 		End If
 
-		If GSCEnabled And Not TimpTab Then
+		If GSCEnabled And Not HasGSCTab Then
 			Dim TB As RENVEVIATab
 			Dim TP As RENVEVIATabPage
 			TB = FORMInput.TAB_MDGeneral
@@ -85,7 +85,7 @@ Partial Module ModelData_Mod
 		Else
 			' When goal seek is turned off, the tab is dropped and the list hidden. This step must
 			' run before the Exit Sub below.
-			If Not GSCEnabled And TimpTab Then
+			If Not GSCEnabled And HasGSCTab Then
                 RemoveTabFromTabStrip(FORMInput.TAB_MDGeneral, "TAB_GoalSeekControl")
 
                 FORMInput.LST_GeneralGSC.Visible = False
