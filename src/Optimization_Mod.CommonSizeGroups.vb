@@ -246,7 +246,7 @@ Partial Module Optimization_Mod
         Dim CurrentValue As Single
         Dim GoalNumber As Single
         Dim G As Integer
-        Dim Safety As Single
+        Dim Weighting As Single
         Dim AB As Object
         Dim bb As Object
 
@@ -310,7 +310,7 @@ Partial Module Optimization_Mod
                 If .Apply Then
                     NullI = NullI + 1
                     GoalNumber = .GoalValueSolver
-                    Safety = 1.0!
+                    Weighting = 1.0!
 
                     ' Parameter 24 is rounded to an integer and picks the constraint form. Modes 0
                     ' and 2 compare against the goal and divide by it, 1 and 3 use the plain
@@ -326,12 +326,12 @@ Partial Module Optimization_Mod
 
                         Case 2
                             CurrentValue = .GetCurrentSolverValue(False)
-                            Safety = .GoalWeighting
+                            Weighting = .GoalWeighting
 
                         Case 3
                             CurrentValue = .GetCurrentSolverValue(False) - GoalNumber
                             GoalNumber = 0.0!
-                            Safety = .GoalWeighting
+                            Weighting = .GoalWeighting
 
                     End Select
 
@@ -339,15 +339,15 @@ Partial Module Optimization_Mod
                     ' goal. Modes 1 and 3 always land here, because the goal has already been
                     ' subtracted from CurrentValue and GoalNumber set to 0.
                     If Abs(GoalNumber) < 0.0001 Then
-                        ConstraintValue(2 * NullI - 1) = CurrentValue * Safety - GSCBeta
-                        ConstraintValue(2 * NullI) = CurrentValue * -1 * Safety - GSCBeta
+                        ConstraintValue(2 * NullI - 1) = CurrentValue * Weighting - GSCBeta
+                        ConstraintValue(2 * NullI) = CurrentValue * -1 * Weighting - GSCBeta
                     ElseIf Abs(GoalNumber) > 0.0! Then
                         ' Both entries of a pair hold the same term with opposite sign, minus
                         ' GSCBeta. Both are at or below zero only while the term lies within plus
-                        ' or minus GSCBeta. For a goal of 100, a current value of 110, Safety 1
+                        ' or minus GSCBeta. For a goal of 100, a current value of 110, Weighting 1
                         ' and GSCBeta 0.05, the term is 0.1 and the pair is 0.05 and -0.15.
-                        ConstraintValue(2 * NullI - 1) = (CurrentValue - GoalNumber) / Abs(GoalNumber) * Safety - GSCBeta
-                        ConstraintValue(2 * NullI) = (CurrentValue - GoalNumber) / Abs(GoalNumber) * -1 * Safety - GSCBeta
+                        ConstraintValue(2 * NullI - 1) = (CurrentValue - GoalNumber) / Abs(GoalNumber) * Weighting - GSCBeta
+                        ConstraintValue(2 * NullI) = (CurrentValue - GoalNumber) / Abs(GoalNumber) * -1 * Weighting - GSCBeta
                     End If
                 End If
             End With
