@@ -36,7 +36,7 @@ Partial Friend Class Pipe_Cls
 		Dim param As Double
 		Dim equivLength As Single
 
-		Dim caps As String
+		Dim SizeGroupName As String
 
 		Dim local_hostappnumber As String = ""
 		hostappnumber = GetAppNumber(local_hostappnumber)
@@ -407,12 +407,12 @@ Partial Friend Class Pipe_Cls
 					End If
 
 				Case 33
-					caps = GetPipeCommonSizeGroupName(PipeIndexFromTag(Number))
+					SizeGroupName = GetPipeCommonSizeGroupName(PipeIndexFromTag(Number))
 					' A group name of "None" from the lookup is shown as "Not in Group".
-					If caps = "None" Then
+					If SizeGroupName = "None" Then
 						tempstr.Append(vbTab & "Not in Group")
 					Else
-						tempstr.Append(vbTab & caps)
+						tempstr.Append(vbTab & SizeGroupName)
 					End If
 
 				Case 34
