@@ -385,7 +385,7 @@ Friend Class GraphTransient
         Dim PAmbient As Single
         Dim TimeStepNum As Integer
         Dim FlowPathIndex As Integer
-        Dim SegmentPool As New Hashtable
+        Dim ExtraPoints As New Hashtable
 
         'determine if XTS.
         Dim XTS As Boolean = False
@@ -846,7 +846,7 @@ CONTINUE_TIME_STEP:
 
         ' Adds the seconds spent building rows to the total since SetupGraph.
         TimeBuildingArray = TimeBuildingArray + DateAndTime.Timer - MasterClock
-        LoadChart(XData, YData, FirstPlot, SegmentPool, ScenarioIndex)
+        LoadChart(XData, YData, FirstPlot, ExtraPoints, ScenarioIndex)
 
         ' Finds the first row whose column 0 holds -1, which is the first second-axis row. The
         ' moves below take a value above 0 to mean that two envelope series, one per axis, were
