@@ -349,10 +349,10 @@ Public Class RENVEVIATableLayoutDropDown
       ' Example: 7 chosen items show the first 5 names followed by ...<more>.
       If i > 5 Then
         'show only the first 5 and then <more>
-        Dim widgets() As String = s.Split(vbCrLf)
+        Dim NameLines() As String = s.Split(vbCrLf)
         s = ""
         For x As Integer = 0 To 4
-          s &= widgets(x)
+          s &= NameLines(x)
         Next
         s &= "...<more>"
       End If
