@@ -16,7 +16,7 @@ Partial Friend Class Pipe_Form
 		':Modified: 7/30/08
 
 		Dim Index As Integer = 0
-        Dim PrecheckLegalResp As Integer
+        Dim SpecialConditionChanged As Integer
         Dim PrevSpecialCondition As Integer
 		Dim PrevNameNumCodeValue As Integer
 		Dim PrevNumPipes As Integer
@@ -93,7 +93,7 @@ Partial Friend Class Pipe_Form
 			' If drawing settings are changed such as increase or decrease vessel spacing
 			' then GraphicsChange = True from the Drawing Module
 
-			PrecheckLegalResp = 0
+			SpecialConditionChanged = 0
 			' A SpecialCondition of -1 is left untouched. Otherwise it becomes 0 or 1, and a
 			' change forces a redraw at the end of the routine.
 			If .SpecialCondition <> -1 Then
@@ -107,7 +107,7 @@ Partial Friend Class Pipe_Form
 				End If
 
 				If PrevSpecialCondition <> .SpecialCondition Then
-					PrecheckLegalResp = -1
+					SpecialConditionChanged = -1
 				End If
 			End If
 
@@ -332,7 +332,7 @@ Partial Friend Class Pipe_Form
 			End If 
 		End With ' Temp Pipe data
 		
-		If PrecheckLegalResp = -1 Then
+		If SpecialConditionChanged = -1 Then
 			GraphicsChange = True
 		End If
 		
