@@ -169,7 +169,7 @@ Friend Class PulsationData
         'argument.
         Dim strDifferences As New System.Text.StringBuilder
         Dim s As PulsationData = TryCast(PulsationDataIn, PulsationData)
-        Dim ObjectComponependent As String
+        Dim CheckString As String
         Dim PulseLocLabel, PulseLocVal As String
         Dim OldAllowedMismatchAvg_Tol, NewAllowedMismatchAvg_Tol As String
 
@@ -244,23 +244,23 @@ Friend Class PulsationData
                                     Select Case Me.localPFAParameters.PFAPulseSource
                                         Case PFAPulseSourceEnum.PFAPulseSourceOther
                                         Case PFAPulseSourceEnum.PFAPulseSourcePDPump
-                                            ' ObjectComponependent is set to an empty string
+                                            ' CheckString is set to an empty string
                                             ' before each GetAppNumber call. Each call therefore
                                             ' starts from the same input, whatever the previous
                                             ' call left in it.
-                                            ObjectComponependent = ""
+                                            CheckString = ""
                                             ' The app number decides the wording. DHTR reports a
                                             ' reciprocating pump and API Standard 674, and RC
                                             ' reports a reciprocating compressor and API Standard
                                             ' 618. PulseLocVal is the heading for the
                                             ' EvaluatingAPI618 line, and PulseLocLabel is the
                                             ' heading for the tag line.
-                                            If GetAppNumber(ObjectComponependent) = App.DHTR Then
+                                            If GetAppNumber(CheckString) = App.DHTR Then
                                                 PulseLocLabel = "Reciprocating Pump Tag"
                                                 PulseLocVal = "API Standard 674"
                                             Else
-                                                ObjectComponependent = ""
-                                                If GetAppNumber(ObjectComponependent) = App.RC Then
+                                                CheckString = ""
+                                                If GetAppNumber(CheckString) = App.RC Then
                                                     PulseLocLabel = "Reciprocating Compressor Tag"
                                                     PulseLocVal = "API Standard 618"
                                                 End If
