@@ -424,10 +424,10 @@ Partial Class Graph_UC
         ' A child node shows its top-level message, so clicking any line of a warning gives the
         ' same explanation.
         If e.Node.Level = 0 Then p = e.Node Else p = e.Node.Parent
-        Dim succ90 As New List(Of String)
-        succ90.Add("Detailed Message Description:")
-        succ90.Add(p.Text)
-        succ90.Add("")
+        Dim DescriptionLines As New List(Of String)
+        DescriptionLines.Add("Detailed Message Description:")
+        DescriptionLines.Add(p.Text)
+        DescriptionLines.Add("")
         ' The explanation is chosen from the first 10 characters of the message. Substring throws
         ' ArgumentOutOfRangeException when the text is shorter than 10 characters.
         Select Case p.Text.Substring(0, 10)
@@ -435,85 +435,85 @@ Partial Class Graph_UC
             Case Is = "One of the"
 
             Case Is = "Pipes do n"
-                succ90.Add("The desired pipe(s) in the multi-scenario graph do not exist in some of the scenarios.")
-                succ90.Add("    ")
-                succ90.Add("The pipe(s) have either been deleted or the pipe number has been changed in the listed scenarios.")
-                succ90.Add("    ")
-                succ90.Add("If you want to display this multi-scenario graph with the pipe which do not exist, you will need to")
-                succ90.Add("re-create each scenario. Otherwise, there is no way to display results for these pipes.")
+                DescriptionLines.Add("The desired pipe(s) in the multi-scenario graph do not exist in some of the scenarios.")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("The pipe(s) have either been deleted or the pipe number has been changed in the listed scenarios.")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("If you want to display this multi-scenario graph with the pipe which do not exist, you will need to")
+                DescriptionLines.Add("re-create each scenario. Otherwise, there is no way to display results for these pipes.")
             Case Is = "Junctions "
-                succ90.Add("The desired junction(s) in the multi-scenario graph do not exist in some of the scenarios. ")
-                succ90.Add("    ")
-                succ90.Add("The junctions(s) have either been deleted or the junction number has been changed in the listed")
-                succ90.Add("scenarios.")
-                succ90.Add("    ")
-                succ90.Add("If you want to display this multi-scenario graph with the junctions which do not exist, you will")
-                succ90.Add("need to re-create each scenario. Otherwise, there is no way to display results for these junctions.")
+                DescriptionLines.Add("The desired junction(s) in the multi-scenario graph do not exist in some of the scenarios. ")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("The junctions(s) have either been deleted or the junction number has been changed in the listed")
+                DescriptionLines.Add("scenarios.")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("If you want to display this multi-scenario graph with the junctions which do not exist, you will")
+                DescriptionLines.Add("need to re-create each scenario. Otherwise, there is no way to display results for these junctions.")
             Case Is = "Section in"
-                succ90.Add("You have used different pipe sectioning in these scenarios based on the Pipe Sectioning and Output Group in Analysis Setup. ")
-                succ90.Add("This has made it difficult to compare results between certain scenarios.")
-                succ90.Add("    ")
-                succ90.Add("If you want to create this multi-scenario graph with all selected scenarios, you will need to ")
-                succ90.Add("load each scenario which differs, open Analysis Setup and re-section the piping to make it the ")
-                succ90.Add("same as the other scenarios. Then rerun it.")
-                succ90.Add("    ")
-                succ90.Add("If you want to keep the pipe sectioning different as it is now, you cannot create the multi-scenario")
-                succ90.Add("graph. Consider creating separate graphs for each scenario which has different sectioning.")
+                DescriptionLines.Add("You have used different pipe sectioning in these scenarios based on the Pipe Sectioning and Output Group in Analysis Setup. ")
+                DescriptionLines.Add("This has made it difficult to compare results between certain scenarios.")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("If you want to create this multi-scenario graph with all selected scenarios, you will need to ")
+                DescriptionLines.Add("load each scenario which differs, open Analysis Setup and re-section the piping to make it the ")
+                DescriptionLines.Add("same as the other scenarios. Then rerun it.")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("If you want to keep the pipe sectioning different as it is now, you cannot create the multi-scenario")
+                DescriptionLines.Add("graph. Consider creating separate graphs for each scenario which has different sectioning.")
 
             Case Is = "The output"
-                succ90.Add("Multi-scenario graphs can only display scenarios which have previously generated Output results. ")
-                succ90.Add("    ")
-                succ90.Add("If you want to display this multi-scenario graph with all scenarios, you need to Load and Run")
-                succ90.Add("each scenario which currently does not have an Output file.  Then regenerate this graph.")
-                succ90.Add("    ")
-                succ90.Add("If you do not want the scenarios with missing output files in this multi-scenario graph, ")
-                succ90.Add("you need to open the Multi-Scenario (Select Scenarios) and remove each scenario from the ")
-                succ90.Add("list of selections. Then regenerate this graph.")
+                DescriptionLines.Add("Multi-scenario graphs can only display scenarios which have previously generated Output results. ")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("If you want to display this multi-scenario graph with all scenarios, you need to Load and Run")
+                DescriptionLines.Add("each scenario which currently does not have an Output file.  Then regenerate this graph.")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("If you do not want the scenarios with missing output files in this multi-scenario graph, ")
+                DescriptionLines.Add("you need to open the Multi-Scenario (Select Scenarios) and remove each scenario from the ")
+                DescriptionLines.Add("list of selections. Then regenerate this graph.")
 
             Case Is = "The curren"
-                succ90.Add("The selected scenarios in the displayed graph do not include the current scenario.  The current")
-                succ90.Add("scenario was added because a multi-scenario graph cannot be displayed which does not include")
-                succ90.Add("which scenario is currently active.")
-                succ90.Add("    ")
-                succ90.Add("If you want to keep the current scenario included with the selected scenarios, create or update")
-                succ90.Add("a Graph List item.")
-                succ90.Add("    ")
-                succ90.Add("If you do not want the current scenario in this graph, then switch to one of the selected scenarios")
-                succ90.Add("in the graph and regenerate the graph.")
+                DescriptionLines.Add("The selected scenarios in the displayed graph do not include the current scenario.  The current")
+                DescriptionLines.Add("scenario was added because a multi-scenario graph cannot be displayed which does not include")
+                DescriptionLines.Add("which scenario is currently active.")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("If you want to keep the current scenario included with the selected scenarios, create or update")
+                DescriptionLines.Add("a Graph List item.")
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("If you do not want the current scenario in this graph, then switch to one of the selected scenarios")
+                DescriptionLines.Add("in the graph and regenerate the graph.")
 
             Case Is = "Transient "
-                succ90.Add("The selected scenarios in the displayed graph have differences in transient data.")
-                succ90.Add("     ")
-                succ90.Add("The following transient control parameters must be equal:")
-                succ90.Add("     ")
-                succ90.Add("   - Time Step Value")
-                succ90.Add("   - Total Number of Time Steps")
-                succ90.Add("   - Frequency")
-                succ90.Add("   - Start Time")
-                succ90.Add("   - Stop Time")
+                DescriptionLines.Add("The selected scenarios in the displayed graph have differences in transient data.")
+                DescriptionLines.Add("     ")
+                DescriptionLines.Add("The following transient control parameters must be equal:")
+                DescriptionLines.Add("     ")
+                DescriptionLines.Add("   - Time Step Value")
+                DescriptionLines.Add("   - Total Number of Time Steps")
+                DescriptionLines.Add("   - Frequency")
+                DescriptionLines.Add("   - Start Time")
+                DescriptionLines.Add("   - Stop Time")
             Case Is = "This graph"
-                succ90.Add("Due to limitations in graphing large amounts of data, the graph has skipped some data points.")
-                succ90.Add("")
-                succ90.Add("Your current maximum number of datapoints per graph is: " & GraphMaxTotalPoints)
-                succ90.Add("    ")
-                succ90.Add("You can change this value under Tools-->User Options-->General-->Other-->Data Points per Graph.")
+                DescriptionLines.Add("Due to limitations in graphing large amounts of data, the graph has skipped some data points.")
+                DescriptionLines.Add("")
+                DescriptionLines.Add("Your current maximum number of datapoints per graph is: " & GraphMaxTotalPoints)
+                DescriptionLines.Add("    ")
+                DescriptionLines.Add("You can change this value under Tools-->User Options-->General-->Other-->Data Points per Graph.")
             Case Is = "Analysis T"
-                succ90.Add("Scenarios using Steady State Analysis will not have Maximum or Minimum Profile plots")
+                DescriptionLines.Add("Scenarios using Steady State Analysis will not have Maximum or Minimum Profile plots")
             Case Is = "Note: The "
                 ' Both variants of this note share a prefix, so they are told apart by whether the
                 ' text contains "longer".
                 If p.Text.Contains("longer") Then
-                    succ90.Add("The animation time range is based on the currently loaded scenario.")
-                    succ90.Add("Max/Min plots are evaluated for all time steps regardless of current scenario,")
-                    succ90.Add(" but the plot for specific time steps will be contained to the current scenario's time range.")
+                    DescriptionLines.Add("The animation time range is based on the currently loaded scenario.")
+                    DescriptionLines.Add("Max/Min plots are evaluated for all time steps regardless of current scenario,")
+                    DescriptionLines.Add(" but the plot for specific time steps will be contained to the current scenario's time range.")
                 Else
-                    succ90.Add("The animation time range is based on the currently loaded scenario.")
-                    succ90.Add("When the animation reaches the given scenario's stop time,")
-                    succ90.Add(" the related plot(s) will become blank.")
+                    DescriptionLines.Add("The animation time range is based on the currently loaded scenario.")
+                    DescriptionLines.Add("When the animation reaches the given scenario's stop time,")
+                    DescriptionLines.Add(" the related plot(s) will become blank.")
                 End If
         End Select
         Dim gen As New General_Info_Form
-        Dim strarr() As String = succ90.ToArray
+        Dim strarr() As String = DescriptionLines.ToArray
         gen.Text = "Multi-Scenario Graphing Message Description"
         gen.LBL_Header.Text = ""
         gen.BTN_Help.Visible = False
