@@ -14,12 +14,12 @@ Partial Class Graph_UC
             Exit Sub
         End If
         Dim tipdisplayed As Boolean = False
-        Dim aloc As Boolean = False
+        Dim PointRectHit As Boolean = False
         For Each jr As Jrect In JCTrects
             ' Only the first rect containing the hit point counts. Rects with text give the hand
             ' cursor but no value tooltip.
             If jr.rect.Contains(e.HitInfo.HitPoint) Then
-                aloc = True
+                PointRectHit = True
                 If jr.text = "" Then
                     Dim pt = GRA_Data.Series(jr.point.Series).Points(jr.point.PointIndex)
                     Dim num As Long, den As Long
@@ -62,7 +62,7 @@ Partial Class Graph_UC
             tt_graph.Hide(GRA_Data)
         End If
         ' A hit on a point rect takes priority over every axis, legend and diagram check below.
-        If aloc Then
+        If PointRectHit Then
             hottracking = True
             Me.Cursor = Cursors.Hand
             Exit Sub
