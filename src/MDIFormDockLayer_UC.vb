@@ -115,41 +115,41 @@ Friend Class MDIFormDockLayer_UC
 
     Private Sub DocumentManager1_DocumentActivate(sender As Object, e As DevExpress.XtraBars.Docking2010.Views.DocumentEventArgs) Handles DocumentManager1.DocumentActivate
         If e.Document.Control Is Nothing Then Exit Sub
-        Dim CBoxa As Form
+        Dim HostedForm As Form
 
         Try
             ' The hosted form sits one or two levels below Control.Controls(0); any other nesting
-            ' leaves CBoxa unset and nothing is activated. Errors are swallowed, so a document
+            ' leaves HostedForm unset and nothing is activated. Errors are swallowed, so a document
             ' without the expected child containers is ignored.
             FORMGraph.AnimationMode = AnimationModeEnum.AnimationModeStop
             If e.Document.Control.Controls(0).Controls.Count = 0 Then Exit Sub
 
 
             If TypeOf (e.Document.Control.Controls(0).Controls(0)) Is Form Then
-                CBoxa = e.Document.Control.Controls(0).Controls(0)
+                HostedForm = e.Document.Control.Controls(0).Controls(0)
             ElseIf TypeOf (e.Document.Control.Controls(0).Controls(0).Controls(0)) Is Form Then
-                CBoxa = e.Document.Control.Controls(0).Controls(0).Controls(0)
+                HostedForm = e.Document.Control.Controls(0).Controls(0).Controls(0)
             End If
 
-            If CBoxa IsNot Nothing Then
-                CBoxa.Activate()
+            If HostedForm IsNot Nothing Then
+                HostedForm.Activate()
                 ' FORMMDIControls is activated but never becomes ActiveMDIChild or triggers
                 ' ActiveContentChanged.
-                If CBoxa Is FORMMDIControls Then Exit Sub
-                FORMMDI.ActiveContentChanged(CBoxa)
-                ActiveMDIChild = CBoxa
-                If CBoxa Is FormGraphTabber = True Then
+                If HostedForm Is FORMMDIControls Then Exit Sub
+                FORMMDI.ActiveContentChanged(HostedForm)
+                ActiveMDIChild = HostedForm
+                If HostedForm Is FormGraphTabber = True Then
                     FormGraphTabber.ShowFloatingWindows(True)
                     FORMGraphData.ValidateMe()
                 Else
                     FormGraphTabber.ShowFloatingWindows(False)
                 End If
                 SetTabStyles()
-                If CBoxa Is FormGraphTabber = True Then FORMGraph.Tim_GraphGuide.Start()
+                If HostedForm Is FormGraphTabber = True Then FORMGraph.Tim_GraphGuide.Start()
                 ' The overview follows the visual report diagram only when FORMVisual is active;
                 ' every other form points it at the workspace diagram.
                 If FormOverview Is Nothing Then Exit Sub
-                If CBoxa Is FORMVisual Then
+                If HostedForm Is FORMVisual Then
                     FormOverview.DiagramMap.Observed = FORMVisual.DiagramVR
                     FormOverview.Text = "Visual Report Overview"
                 Else
@@ -190,26 +190,26 @@ Friend Class MDIFormDockLayer_UC
     End Sub
     Private Sub TabbedView1_DocumentActivated(sender As Object, e As DevExpress.XtraBars.Docking2010.Views.DocumentEventArgs) Handles TabbedView1.DocumentActivated
         If e.Document.Control Is Nothing Then Exit Sub
-        Dim CBoxa As Form
+        Dim HostedForm As Form
         Try
             If e.Document.Control.Controls(0).Controls.Count = 0 Then Exit Sub
             If TypeOf (e.Document.Control.Controls(0).Controls(0)) Is Form Then
                 If e.Document.Control.Controls(0).Controls(0) Is Nothing Then Exit Sub
 
-                CBoxa = e.Document.Control.Controls(0).Controls(0)
+                HostedForm = e.Document.Control.Controls(0).Controls(0)
 
-                CBoxa.Activate()
-                If CBoxa Is FORMMDIControls Then Exit Sub
-                FORMMDI.ActiveContentChanged(CBoxa)
-                ActiveMDIChild = CBoxa
-                If CBoxa Is FormGraphTabber Then
+                HostedForm.Activate()
+                If HostedForm Is FORMMDIControls Then Exit Sub
+                FORMMDI.ActiveContentChanged(HostedForm)
+                ActiveMDIChild = HostedForm
+                If HostedForm Is FormGraphTabber Then
                     FormGraphTabber.ShowFloatingWindows(True)
                 Else
                     FormGraphTabber.ShowFloatingWindows(False)
                 End If
                 SetTabStyles()
-                If CBoxa Is FormGraphTabber Then FORMGraph.Tim_GraphGuide.Start()
-                If CBoxa Is FORMSizingPanel Then FORMSizingPanel.CheckChecked()
+                If HostedForm Is FormGraphTabber Then FORMGraph.Tim_GraphGuide.Start()
+                If HostedForm Is FORMSizingPanel Then FORMSizingPanel.CheckChecked()
                 SetShownPrimaryWindows()
 
 
