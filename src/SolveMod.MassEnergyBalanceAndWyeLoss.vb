@@ -29,7 +29,7 @@ Partial Module SolveMod
         ' Freshly allocated arrays start at zero, so a junction with no boundary flow contributes
         ' nothing.
         Dim QStdMakeup(MaxJctIndex) As Double
-        Dim QMakeupAppleTalk(MaxPipeIndex) As Double
+        Dim QPipeMakeup(MaxPipeIndex) As Double
         Dim HPipeMakeup(MaxPipeIndex) As Double
         Dim HMakeup(MaxJctIndex) As Double
 
@@ -69,7 +69,7 @@ Partial Module SolveMod
         Next j
 
         'get the mass flow in each pipe
-        GetPipeOutputVars(QMakeupAppleTalk, 4, PipeUnits, 0, False, True, TimeStep, False)
+        GetPipeOutputVars(QPipeMakeup, 4, PipeUnits, 0, False, True, TimeStep, False)
 
         ' Each call with SetupOutput True adds another tab page.
         If SetupOutput Then
@@ -133,9 +133,9 @@ Partial Module SolveMod
                 ' at this junction, any other pipe as negative. In a converged solution the TOTAL
                 ' row is then near zero.
                 If JctObj(j).PipeNumber(Index) > 0 Then
-                    QForPipe = QMakeupAppleTalk(PipeIndex)
+                    QForPipe = QPipeMakeup(PipeIndex)
                 Else
-                    QForPipe = -QMakeupAppleTalk(PipeIndex)
+                    QForPipe = -QPipeMakeup(PipeIndex)
                 End If
                 Dum += QForPipe
                 ' Energy uses the same sign as the flow. Parameter 79 is read for positive pipes
