@@ -32,7 +32,7 @@ Partial Module SOLVMOD2
         Dim Reynolds_Ratio As Single
         Dim Conv_Secondary As Double
         Dim ConvCoeff_1 As Double
-        Dim CanonFileRecordCount As Integer
+        Dim CanonDataSetIndex As Integer
         Dim S1 As Single
         Dim TStag2 As Double
         Dim MetalConductivity As Single
@@ -160,11 +160,11 @@ Partial Module SOLVMOD2
                                     Phex = Phex + (HX.HeatRateCurveFitConstantSolver(L) * HeatRateFlow ^ L)
                                 Next
                             ElseIf HX.HeatRateCurveFitType = GlobalDeclarations.HRCurveFitTypeEnum.CANON_DATAFILE Then
-                                CanonFileRecordCount = ComponentData.RawDataManager.GetDataSetIndex(HX.HeatRateRawDataFileName)
+                                CanonDataSetIndex = ComponentData.RawDataManager.GetDataSetIndex(HX.HeatRateRawDataFileName)
                                 ' A data set index of zero or less means the named raw data file
                                 ' was not found, and no interpolation is done.
-                                If CanonFileRecordCount > 0 Then
-                                    Phex = ComponentData.RawDataManager(CanonFileRecordCount).GetInterpolatedValueSolverUnits(CSng(HeatRateFlow),
+                                If CanonDataSetIndex > 0 Then
+                                    Phex = ComponentData.RawDataManager(CanonDataSetIndex).GetInterpolatedValueSolverUnits(CSng(HeatRateFlow),
                                                                                                                              1,
                                                                                                                              True,
                                                                                                                              0,
@@ -249,9 +249,9 @@ Partial Module SOLVMOD2
                                                 Uo1 = Uo1 + (HX.HeatRateCurveFitConstantSolver(L) * HeatRateFlow ^ L)
                                             Next
                                         ElseIf HX.HeatRateCurveFitType = GlobalDeclarations.HRCurveFitTypeEnum.CANON_DATAFILE Then
-                                            CanonFileRecordCount = ComponentData.RawDataManager.GetDataSetIndex(HX.HeatRateRawDataFileName)
-                                            If CanonFileRecordCount > 0 Then
-                                                Uo1 = ComponentData.RawDataManager(CanonFileRecordCount).GetInterpolatedValueSolverUnits(CSng(HeatRateFlow), 1, True, 0, False, False, False)
+                                            CanonDataSetIndex = ComponentData.RawDataManager.GetDataSetIndex(HX.HeatRateRawDataFileName)
+                                            If CanonDataSetIndex > 0 Then
+                                                Uo1 = ComponentData.RawDataManager(CanonDataSetIndex).GetInterpolatedValueSolverUnits(CSng(HeatRateFlow), 1, True, 0, False, False, False)
                                             End If
                                         End If
 
