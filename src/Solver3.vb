@@ -895,10 +895,10 @@ Module Solver3
         Dim EventTooltip As String
         Dim TargetMsg As String
         Dim ExitFcn As Boolean
-        Dim StrayForm As General_Info_Form
+        Dim InfoForm As General_Info_Form
 
         CheckEventPipes = True
-        StrayForm = New General_Info_Form
+        InfoForm = New General_Info_Form
         ExitFcn = True
 
         For JctIndex = 1 To MaxJctIndex
@@ -1000,19 +1000,19 @@ Module Solver3
                                 ' The title and header are set once, on the first problem found.
                                 If ExitFcn = True Then
                                     ExitFcn = False
-                                    StrayForm.Text = "Invalid Events"
-                                    StrayForm.LBL_Header.Text = "The following events are based on pipes or junctions that no longer exist:"
+                                    InfoForm.Text = "Invalid Events"
+                                    InfoForm.LBL_Header.Text = "The following events are based on pipes or junctions that no longer exist:"
                                 End If
                                 If Not String.IsNullOrEmpty(EventTooltip) Then
-                                    StrayForm.LST_Info.RENVEVIAListAdd(EventTooltip)
+                                    InfoForm.LST_Info.RENVEVIAListAdd(EventTooltip)
                                 End If
                                 If Not String.IsNullOrEmpty(SecondMsg) Then
-                                    StrayForm.LST_Info.RENVEVIAListAdd(SecondMsg)
+                                    InfoForm.LST_Info.RENVEVIAListAdd(SecondMsg)
                                 End If
                                 ' A blank line follows an entry only when a second message was
                                 ' added.
                                 If Not String.IsNullOrEmpty(SecondMsg) Then
-                                    StrayForm.LST_Info.RENVEVIAListAdd("")
+                                    InfoForm.LST_Info.RENVEVIAListAdd("")
                                 End If
                             End If
                         Next FieldIndex
@@ -1024,15 +1024,15 @@ Module Solver3
         CheckEventPipes = ExitFcn
         If ExitFcn = False Then
             If BatchMode = False Then
-                StrayForm.ShowData(0, 0, True)
-                StrayForm.ShowDialog()
+                InfoForm.ShowData(0, 0, True)
+                InfoForm.ShowDialog()
             Else
-                StrayForm.PrintFormToBatchLog(True)
+                InfoForm.PrintFormToBatchLog(True)
                 BatchFileError = True
 
             End If
         End If
-        StrayForm.Dispose()
+        InfoForm.Dispose()
     End Function
 
     ''' <summary>
