@@ -465,7 +465,7 @@ Completed:
                    ByVal gamma1 As Double, ByVal Rg1 As Double, Optional ByVal TStagStart As Double = -1) As Double
 
         Dim CpSonic As Single
-        Dim ZOut, DROut, DegSing As Double
+        Dim ZOut, DROut, GammaAve As Double
         Dim TStagAve As Double
 
         ' VB gives And priority over Or, so this reads (Pipe = 0 And source 2) Or Pipe < 0 Or
@@ -477,12 +477,12 @@ Completed:
         Else
             If TStagStart < 0 Then TStagStart = T_1 * (1 + (gamma1 - 1) / 2 * M1 ^ 2) 'Initial guess T static plus 1/2 dynamic factor
             TStagAve = (TStagStart + T_1) / 2 'Integrate gamma/T dT from T_1 to TStag using the value at the average temperature ((TStag+T_1)/2)
-            GetProps_Cp_Gamma_Z_ASonic(Pipe, TStagAve, P1, CpSonic, DegSing, ZOut, DROut, False, 0, 0, 0, 0, False, True)
-            ' When DegSing equals gamma1 this reduces to the legacy form, since
+            GetProps_Cp_Gamma_Z_ASonic(Pipe, TStagAve, P1, CpSonic, GammaAve, ZOut, DROut, False, 0, 0, 0, 0, False, True)
+            ' When GammaAve equals gamma1 this reduces to the legacy form, since
             ' gamma/2*(1-1/gamma) = (gamma-1)/2. Properties are taken once, at the midpoint of the
             ' guess and T_1, with no further iteration. Legacy example: T_1 = 500, gamma1 = 1.4,
             ' M1 = 0.5 gives 500*(1+0.2*0.25) = 525.
-            TStag = T_1 * (1 + gamma1 / 2 * (1 - 1 / DegSing) * M1 ^ 2)
+            TStag = T_1 * (1 + gamma1 / 2 * (1 - 1 / GammaAve) * M1 ^ 2)
         End If
         TStag = TemperatureLimit(TStag)
 
@@ -492,7 +492,7 @@ Completed:
                    ByVal gamma1 As Double, ByVal Rg1 As Double, Optional ByVal TStaticStart As Double = -1) As Double
 
         Dim CpSonic As Single
-        Dim ZOut, DROut, DegSing As Double
+        Dim ZOut, DROut, GammaAve As Double
         Dim TStaticAve As Double
 
         If Pipe = 0 And SystemData.DatabaseSource = 2 Or Pipe < 0 Or SolutionData.UseImprovedStagStaticMethod = False Or SystemData.GammaAccuracy = GammaAccuracyEnum.FastGamma Then
@@ -501,10 +501,10 @@ Completed:
         Else
             If TStaticStart < 0 Then TStaticStart = To_1 / (1 + (gamma1 - 1) / 2 * M1 ^ 2) 'Initial guess T stag minus 1/2 dynamic factor
             TStaticAve = (TStaticStart + To_1) / 2 'Integrate gamma/T dT from TStatic to T0 using the value at the average temperature ((TStatic+To_1)/2)
-            GetProps_Cp_Gamma_Z_ASonic(Pipe, TStaticAve, P1, CpSonic, DegSing, ZOut, DROut, False, 0, 0, 0, 0, False, True)
-            ' This inverts TStag. When DegSing equals gamma1 it matches the legacy line, e.g.
+            GetProps_Cp_Gamma_Z_ASonic(Pipe, TStaticAve, P1, CpSonic, GammaAve, ZOut, DROut, False, 0, 0, 0, 0, False, True)
+            ' This inverts TStag. When GammaAve equals gamma1 it matches the legacy line, e.g.
             ' 525/(1+0.2*0.25) = 500 for gamma1 = 1.4 and M1 = 0.5.
-            TStatic = To_1 / (1 + gamma1 / 2 * (1 - 1 / DegSing) * M1 ^ 2)
+            TStatic = To_1 / (1 + gamma1 / 2 * (1 - 1 / GammaAve) * M1 ^ 2)
         End If
         TStatic = TemperatureLimit(TStatic)
 
