@@ -486,9 +486,9 @@ Partial Friend Class VisualReportControl_Form
             'Go through each item checked in the special selection list box.  If there is a match in the 
             ' grid, check it.
 
-            For Each LBIExaminee As AFTListItem In LST_Show.CheckedItems
+            For Each CheckedItem As AFTListItem In LST_Show.CheckedItems
                 For Row = 1 To GRD_Display.Rows - 1
-                    If LBIExaminee.Value = GRD_Display.Rowdata(Row) Then
+                    If CheckedItem.Value = GRD_Display.Rowdata(Row) Then
                         'if a match, make sure it is checked
                         GRD_Display.SetCellCheck(Row, 0, CheckEnum.Checked)
                         ' Stops at the first row with this value, so each checked item checks at
@@ -496,7 +496,7 @@ Partial Friend Class VisualReportControl_Form
                         Exit For
                     End If
                 Next Row
-            Next LBIExaminee
+            Next CheckedItem
         End If
 
         CheckGrdChecks(GRD_Display)
