@@ -105,8 +105,8 @@ Partial Module SOLVMOD2
 
         LoopCount = 0
         Dim z_TOL As Double = 0.000001
-        Dim PropertyCookie As Integer
-        PropertyCookie = -1
+        Dim DetectCount As Integer
+        DetectCount = -1
 
         Diff1 = JctObj(JX).OutputPressureStag - JctObj(JctDownStream).OutputPressureStag
         Diff = Diff1 + SolverLegObj(Leg).dPAddLeg
@@ -196,12 +196,12 @@ Partial Module SOLVMOD2
                 ' Close to convergence, hand off to the local-iteration detector. A cookie of -2
                 ' ends the loop early, and an error code at or below -5 aborts.
                 If ierrloc < z_TOL * 100.0 And AutoDetectLocal = -1 Then
-                    DetectLocalIteration(JX, "Flow Rate", 308, ierrloc, z_TOL, PropertyCookie, DetectValue)
+                    DetectLocalIteration(JX, "Flow Rate", 308, ierrloc, z_TOL, DetectCount, DetectValue)
 
                     If Not (SolverError > -5) Then
                         'Something wrong exit
                         Exit Function
-                    ElseIf PropertyCookie = -2 Then
+                    ElseIf DetectCount = -2 Then
                         Exit While
                     End If
                 End If
@@ -220,12 +220,12 @@ Partial Module SOLVMOD2
                 'Adaptive convergence test
                 ierrloc = Abs((Flow1 - flo_) / flo_)
                 If ierrloc < z_TOL * 100.0 And AutoDetectLocal = -1 Then
-                    DetectLocalIteration(JX, "Flow Rate", 308, ierrloc, z_TOL, PropertyCookie, DetectValue)
+                    DetectLocalIteration(JX, "Flow Rate", 308, ierrloc, z_TOL, DetectCount, DetectValue)
 
                     If Not (SolverError > -5) Then
                         'Something wrong exit
                         Exit Function
-                    ElseIf PropertyCookie = -2 Then
+                    ElseIf DetectCount = -2 Then
                         Exit While
                     End If
                 End If
