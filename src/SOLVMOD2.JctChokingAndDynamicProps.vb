@@ -304,7 +304,7 @@ Partial Friend Module SOLVMOD2
         Dim M_Old As Double
         Dim diff As Double
         Dim TOLER As Double
-        Dim CriteriaStyle As Integer
+        Dim DetectCount As Integer
 
         ' The static temperature stays fixed at the ambient value for the whole loop. Only
         ' pressure, stagnation temperature, Z and Mach iterate.
@@ -323,7 +323,7 @@ Partial Friend Module SOLVMOD2
         TOLER = 0.000001
 
         'the below variables are used for the local iteration function
-        CriteriaStyle = -1
+        DetectCount = -1
         Dim pctCriteria As Double
         Do
             iter = iter + 1
@@ -351,9 +351,9 @@ Partial Friend Module SOLVMOD2
             diff = Math.Abs((M1 - M_Old) / M1)
             If (diff < TOLER * 100) And (AutoDetectLocal = True) Then
                 'Time to start the AutoDetectLocal thing...
-                DetectLocalIteration(-Pipe, "Mach Number", 315, diff, TOLER, CriteriaStyle, pctCriteria)
+                DetectLocalIteration(-Pipe, "Mach Number", 315, diff, TOLER, DetectCount, pctCriteria)
                 If Not (SolverError > -5) Then Exit Sub
-                If CriteriaStyle = -2 Then Exit Do 'we must exit if we are close to machine limits
+                If DetectCount = -2 Then Exit Do 'we must exit if we are close to machine limits
             End If
 
             'Loop Condition
