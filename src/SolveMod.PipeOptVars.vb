@@ -27,7 +27,7 @@ Partial Friend Module SolveMod
         If OptimizationUse = OptimizationUseEnum.OptimizationUseGSC Then Exit Sub
 
         Dim BegTempItem As Integer, EndTempItem As Integer, j As Long, PipeIndex As Integer
-        Dim SoverStateFound As optobjCategoryEnum
+        Dim CostCategory As optobjCategoryEnum
         Dim Value As Double, Factor As Single
 
         Dim StateText As String, FileUseOutputFile As Boolean = UseOutputFile
@@ -288,21 +288,21 @@ Partial Friend Module SolveMod
                 ' used anywhere, and otherwise from the cost settings. The engineering conversion
                 ' below follows the same source.
                 If IsAutomatedSizingUsedAny() Then
-                    SoverStateFound = OptimizationData.ObjectiveCategory
+                    CostCategory = OptimizationData.ObjectiveCategory
                 Else
-                    SoverStateFound = CostSettings.CostDataType
+                    CostCategory = CostSettings.CostDataType
                 End If
 
                 ' Reset to 1 so that a category other than engineering or monetary leaves costs
                 ' unscaled, even when ConvertUnits is True.
                 Factor = 1
-                If SoverStateFound = optobjCategoryEnum.optobjCatEngineering Then
+                If CostCategory = optobjCategoryEnum.optobjCatEngineering Then
                     If IsAutomatedSizingUsedAny() Then
                         If ConvertUnits Then Factor = GetEngUnitConversionFactor(OptimizationData.ObjectiveCostType(1), Units)
                     Else
                         If ConvertUnits Then Factor = GetEngUnitConversionFactor(CostSettings.CostType(1), Units)
                     End If
-                ElseIf SoverStateFound = optobjCategoryEnum.optobjCatMonetary Then
+                ElseIf CostCategory = optobjCategoryEnum.optobjCatMonetary Then
                     If Not IsUnitsInFamily(AutoDetectCount, Units) Then
                         If ConvertUnits Then Factor = Convert_From_USDollars(ComponentData.ParameterData.PreferredUnits(AutoDetectCount))
                         ' Units is ByRef. When it is not in the currency family, the caller's
