@@ -160,8 +160,8 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
 
                 ' Button2 makes No the default, so pressing Enter does not reset. Any answer but
                 ' Yes leaves grid and layer unchanged.
-                Dim ripcordYN As DialogResult = ShowMessage("Are you sure you want to reset Pipe Parameters to Output Control? This cannot be undone.", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
-                If ripcordYN <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
+                Dim Response As DialogResult = ShowMessage("Are you sure you want to reset Pipe Parameters to Output Control? This cannot be undone.", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+                If Response <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
                 Do Until GRD_SelectedParameters.Rows = 1
                     GRD_SelectedParameters.RemoveItem()
                 Loop
@@ -181,8 +181,8 @@ Partial Friend Class WorkspaceLayers_DisplayText_Form
                 LayerUpdateSelectedTextParameters(LayerDisplayTextSyncType.CurrentSelectedParameters, LayerID, False, False)
 
             Case FormUsage.Jcts
-                Dim ripcordYN As DialogResult = ShowMessage("Are you sure you want to reset Junction Parameters to Output Control? This cannot be undone.", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
-                If ripcordYN <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
+                Dim Response As DialogResult = ShowMessage("Are you sure you want to reset Junction Parameters to Output Control? This cannot be undone.", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing, CType(0, MessageBoxOptions))
+                If Response <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
                 Do Until GRD_SelectedParameters.Rows = 1
                     GRD_SelectedParameters.RemoveItem()
                 Loop
