@@ -34,7 +34,7 @@ Partial Module SolveMod
     Dim AddADelim As Boolean
     Dim MaxTimeString As String
     Dim MinTimeString As String
-    Dim CalibrationInoperative As Boolean
+    Dim ViscDataExist As Boolean
     Dim MessageList As List(Of String)
     Dim ShowTheAlert As Boolean
     Dim ParamID, GridRow, GridCol, TEMPI As Integer
@@ -97,7 +97,7 @@ Partial Module SolveMod
                   Select Case FORMMDI.AnalysisType
                     Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
                       If CalcOutputParamID >= 0 Then
-                        GetPumpSumOutputVars(1, New Integer() {0, JN}, Profile, CalcOutputParamID, Units, 1, CalibrationInoperative, True, TimeStep, UseOutputFileOnly)
+                        GetPumpSumOutputVars(1, New Integer() {0, JN}, Profile, CalcOutputParamID, Units, 1, ViscDataExist, True, TimeStep, UseOutputFileOnly)
                       End If
                       DisplayValue = Profile(1)
                       ' A steady run has a single value, so it serves as minimum and maximum, and
@@ -110,7 +110,7 @@ Partial Module SolveMod
                       ' the message. DisplayValue below is the value at TimeStep and drives Found
                       ' and the summary highlight.
                       If SetupOutput Then
-                        GetPumpOutputVarsTimeRangeSinglePump(DisplayValue2, NPts, CalcOutputParamID, Units, JN, True, CalibrationInoperative)
+                        GetPumpOutputVarsTimeRangeSinglePump(DisplayValue2, NPts, CalcOutputParamID, Units, JN, True, ViscDataExist)
                         Select Case MaxMinFlag
                           Case MaxMinEnum.MinFlag
                             FindMaxMinLimitInArrayD(DisplayValue2, NPts, 0, MaxMinEnum.MinFlag, MinimumValue, Count, 1, MinTimeString, True, .Value) 'Removed  UndefinedDoubleValue + 1 from compare - invalid result with this difference criterion
@@ -120,7 +120,7 @@ Partial Module SolveMod
 
                       End If
 
-                      GetPumpSumOutputVars(1, New Integer() {0, JN}, Profile, CalcOutputParamID, Units, 1, CalibrationInoperative, True, TimeStep, True)
+                      GetPumpSumOutputVars(1, New Integer() {0, JN}, Profile, CalcOutputParamID, Units, 1, ViscDataExist, True, TimeStep, True)
                       DisplayValue = Profile(1)
 
                   End Select
