@@ -1199,7 +1199,7 @@ Friend Class TeeWye
 
         Dim OutSource As datasourceEnum
 
-        Dim PastCount As Integer
+        Dim SlotNumber As Integer
 
         If EXE_Mode Then On Error Resume Next
 
@@ -1214,34 +1214,34 @@ Friend Class TeeWye
         End If
 
         'Compare junction-specific jct type data (present only if jct type not defined as unspecified (0))
-        For PastCount = 1 To 4
+        For SlotNumber = 1 To 4
             GetStringData(ScenarioString, IPos, SepType, ScenarioData, ScenarioDataLen, True)
             GetStringData(ParentString, ParentPos, SepType, ParentData, ParentDataLen, True)
 
             CompareDataString(ActionType, BuildStr, ScenarioData, ParentData, OutSource, JctTypeDataSource, ScenarioDataLen, ParentDataLen, 0)
-            If ActionType = 4 And OutSource = datasourceEnum.datasourceScenario Then SetDataOrigin(PastCount, ScenarioName)
-        Next PastCount
+            If ActionType = 4 And OutSource = datasourceEnum.datasourceScenario Then SetDataOrigin(SlotNumber, ScenarioName)
+        Next SlotNumber
 
 
         'Not optimizable
         If Not ActionType = 3 Then
-            For PastCount = 5 To 6
+            For SlotNumber = 5 To 6
                 GetStringData(ScenarioString, IPos, SepType, ScenarioData, ScenarioDataLen, True)
                 GetStringData(ParentString, ParentPos, SepType, ParentData, ParentDataLen, True)
 
                 CompareDataString(ActionType, BuildStr, ScenarioData, ParentData, OutSource, JctTypeDataSource, ScenarioDataLen, ParentDataLen, 0)
-                If ActionType = 4 And OutSource = datasourceEnum.datasourceScenario Then SetDataOrigin(PastCount, ScenarioName)
-            Next PastCount
+                If ActionType = 4 And OutSource = datasourceEnum.datasourceScenario Then SetDataOrigin(SlotNumber, ScenarioName)
+            Next SlotNumber
         End If
 
         'Not optimizable
         If Not ActionType = 3 Then
-            For PastCount = 7 To 8
+            For SlotNumber = 7 To 8
                 GetStringData(ScenarioString, IPos, SepType, ScenarioData, ScenarioDataLen, True)
                 GetStringData(ParentString, ParentPos, SepType, ParentData, ParentDataLen, True)
 
                 CompareDataString(ActionType, BuildStr, ScenarioData, ParentData, OutSource, JctTypeDataSource, ScenarioDataLen, ParentDataLen, 0)
-            Next PastCount
+            Next SlotNumber
         End If
 
         'NOTE: GetsStringData moves IPos to the next item so following statements retrieve the following entries.
