@@ -235,13 +235,13 @@ Friend Class ViscosityModel
         Dim ScenarioDataSizeType As GlobalDeclarations.datasourceEnum       'determines whether or not the current generic type variable goes into the dataset
         Dim ParentDataSizeType As GlobalDeclarations.datasourceEnum         'this is for the parent - the pipe that originates the data
         Dim ScenarioSizeChngInd As Boolean      'has the current pipe changed size since one of the previous parent pipes
-        Dim ModelOrigin As Integer
+        Dim SlotNumber As Integer
         Dim ScenarioPulpType As Integer
         Dim ParentPulpType As Integer
 
         ParentDataSizeType = GlobalDeclarations.datasourceEnum.datasourceParent     ' set the default value to parent value
         ScenarioSizeChngInd = False
-        ModelOrigin = 26
+        SlotNumber = 26
 
         ' The items-parsed count lands in ScenarioNumViscConst and ParentNumViscConst. The code
         ' below branches on whether the scenario's count is nonzero.
@@ -250,7 +250,7 @@ Friend Class ViscosityModel
 
         Call CommonStrings.CompareDataString(ActionType, LocalDataString, ScenarioScanString, ParentScanString, ScenarioDataSizeType, ParentDataSizeType, ScenarioNumViscConst, ParentNumViscConst, 0)
 
-        If ActionType = 4 And ScenarioDataSizeType = datasourceEnum.datasourceScenario Then GlobalDeclarations.PipeObj(0).SetDataOrigin(ModelOrigin, ScenarioName)
+        If ActionType = 4 And ScenarioDataSizeType = datasourceEnum.datasourceScenario Then GlobalDeclarations.PipeObj(0).SetDataOrigin(SlotNumber, ScenarioName)
 
         If ScenarioNumViscConst <> 0 Then
             ScenarioViscModelType = CommonNumbers.CInteger(ScenarioScanString, False)        ' get the scenario number
@@ -349,7 +349,7 @@ Friend Class ViscosityModel
                 End If
             End If
 
-            If ActionType = 4 Then GlobalDeclarations.PipeObj(0).SetDataOrigin(ModelOrigin, ScenarioName)
+            If ActionType = 4 Then GlobalDeclarations.PipeObj(0).SetDataOrigin(SlotNumber, ScenarioName)
 
             ParentDataSizeType = datasourceEnum.datasourceScenario
 
@@ -375,7 +375,7 @@ Friend Class ViscosityModel
 
                 NumParentConstants = CommonNumbers.CInteger(ParentScanString, False)
 
-                Call CommonStrings.CompareVariableDataString(ActionType, 2, ModelOrigin, 2, LocalDataString, NumScenarioConstants, IPos, ScenarioString, NumParentConstants, ParentPos, ParentString, SepType, ParentDataSizeType, ScenarioName, 0, False, -999)
+                Call CommonStrings.CompareVariableDataString(ActionType, 2, SlotNumber, 2, LocalDataString, NumScenarioConstants, IPos, ScenarioString, NumParentConstants, ParentPos, ParentString, SepType, ParentDataSizeType, ScenarioName, 0, False, -999)
 
                 If ScenarioViscModelType = 3 Or ScenarioViscModelType = 4 Or ScenarioViscModelType = 8 Then
                     If ScenarioPulpType > 0 Then
@@ -422,7 +422,7 @@ Friend Class ViscosityModel
                 End If
             End If
 
-            If ActionType = 4 Then GlobalDeclarations.PipeObj(0).SetDataOrigin(ModelOrigin, ScenarioName)
+            If ActionType = 4 Then GlobalDeclarations.PipeObj(0).SetDataOrigin(SlotNumber, ScenarioName)
 
             ParentDataSizeType = datasourceEnum.datasourceScenario
 
