@@ -37,7 +37,7 @@ Partial Friend Class ScenarioManager
         ' 2 that decides whether any record is returned.
         Dim DataOrigin As datasourceEnum = datasourceEnum.datasourceParent
         Dim JunctionDataSource As datasourceEnum
-        Dim MaxTypeNum As Int32
+        Dim SlotNumber As Int32
         Dim ScenarioNumPersCounters As Int32
         Dim OldSubCounters As Int32
         Dim NewSubCounters As Int32
@@ -140,10 +140,10 @@ Partial Friend Class ScenarioManager
                 Next NewIndex
 
                 ' The variable-length list after field 4 is stored under field number 5.
-                MaxTypeNum = 5
+                SlotNumber = 5
 
                 CompareVariableDataString( _
-                                ActionType, 1, MaxTypeNum, _
+                                ActionType, 1, SlotNumber, _
                                 1, BuildJctScenarioData, OldCounterIndex, NewScenarioOffset, ScenarioString, CounterIndex, ParentOffset, ParentString, _
                                 SepChar, DataOrigin, ScenarioName, ScenarioNumPersCounters, False, -999)
 
@@ -308,7 +308,7 @@ Partial Friend Class ScenarioManager
                     ScenarioDataLength = CInteger(OldJunction, False)
                 End If
                 ParentDataLength = CInteger(NewJunction, False)
-                MaxTypeNum = 45
+                SlotNumber = 45
 
                 ' Field 45 is raw text whose length comes from field 44, so it is cut out by
                 ' length instead of split at a separator. Offsets are 1-based. For example, an
@@ -363,7 +363,7 @@ Partial Friend Class ScenarioManager
                 If ActionType = 4 And _
                     DataSource = datasourceEnum.datasourceScenario Then
 
-                    AllJctTypeObj.SetDataOrigin(MaxTypeNum, ScenarioName)
+                    AllJctTypeObj.SetDataOrigin(SlotNumber, ScenarioName)
                 End If
 
                 ' Descriptor 6 with a count of 0 ends after field 50. Fields 51 to 74,
@@ -534,13 +534,13 @@ Partial Friend Class ScenarioManager
                             End If
                         Next NewIndex
 
-                        MaxTypeNum = 67
+                        SlotNumber = 67
                         ' Only when both sides have the list are its entries compared.
                         ' Otherwise the side that has it is copied entry by entry, and the
                         ' copy alone never marks an override.
                         If ScenarioNumPers >= 2 And ParentNumPers >= 2 Then
                             CompareVariableDataString( _
-                                    ActionType, 1, MaxTypeNum, _
+                                    ActionType, 1, SlotNumber, _
                                     1, BuildJctScenarioData, OldSubCounters, NewScenarioOffset, ScenarioString, NewSubCounters, ParentOffset, ParentString, _
                                     SepChar, DataOrigin, ScenarioName, 0, False, -999)
                         Else
@@ -659,11 +659,11 @@ Partial Friend Class ScenarioManager
                             End If
                         Next NewIndex
 
-                        MaxTypeNum = 73
+                        SlotNumber = 73
                         If ScenarioNumPers >= 8 And _
                             ParentNumPers >= 8 Then
                             Call CompareVariableDataString(ActionType, _
-                                    1, MaxTypeNum, 3, BuildJctScenarioData, OldSubCounters, NewScenarioOffset, ScenarioString, _
+                                    1, SlotNumber, 3, BuildJctScenarioData, OldSubCounters, NewScenarioOffset, ScenarioString, _
                                     NewSubCounters, _
                                     ParentOffset, ParentString, SepChar, DataOrigin, ScenarioName, _
                                     0, False, -999)
