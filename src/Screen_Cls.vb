@@ -2972,7 +2972,7 @@ Friend Class Screen_Cls
         Dim Code As Integer
         Dim DataItemNum As Integer
         Dim ScenarioDataSource As datasourceEnum
-        Dim ItemListEndCode As Integer
+        Dim SlotNumber As Integer
         Dim CounterEndCode As Integer
         Dim CountZero As Boolean
 
@@ -3021,8 +3021,8 @@ Friend Class Screen_Cls
 
         Next CountVar
 
-        ItemListEndCode = 1410
-        Call CompareVariableDataString(ActionType, 1, ItemListEndCode, 1, ReturnString, FieldCounter, IPos, ScenarioString, AppNum, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, CounterEndCode, CountZero, -999)
+        SlotNumber = 1410
+        Call CompareVariableDataString(ActionType, 1, SlotNumber, 1, ReturnString, FieldCounter, IPos, ScenarioString, AppNum, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, CounterEndCode, CountZero, -999)
 
         ' Fields 11 to 19 are plain values with no counter.
         For CountVar = 11 To 19
@@ -3035,12 +3035,12 @@ Friend Class Screen_Cls
         Next CountVar
 
         'Read the RawData data ID.
-        ItemListEndCode = 20
+        SlotNumber = 20
         Str1 = ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, ScenarioDataSource, JctTypeDataSource, ScenarioName)
         ReturnString = ReturnString & Str1
 
         If ActionType = 4 And ScenarioDataSource = datasourceEnum.datasourceScenario Then
-            Call SetDataOrigin(ItemListEndCode, ScenarioName)
+            Call SetDataOrigin(SlotNumber, ScenarioName)
         End If
 
         ' Fields 21 to 24 are skipped for ActionType 3. Field 22 is the counter for the list
@@ -3059,8 +3059,8 @@ Friend Class Screen_Cls
                     Call SetDataOrigin(CountVar, ScenarioName)
                 End If
             Next CountVar
-            ItemListEndCode = 1423
-            Call CompareVariableDataString(ActionType, 1, ItemListEndCode, 1, ReturnString, FieldCounter, IPos, ScenarioString, AppNum, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, CounterEndCode, False, -999)
+            SlotNumber = 1423
+            Call CompareVariableDataString(ActionType, 1, SlotNumber, 1, ReturnString, FieldCounter, IPos, ScenarioString, AppNum, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, CounterEndCode, False, -999)
             For CountVar = 24 To 24
                 Call GetStringData(ScenarioString, IPos, SepType, Str1, Code, True)
                 Call GetStringData(ParentString, ParentPos, SepType, Str2, DataItemNum, True)
