@@ -75,7 +75,7 @@ Partial Friend Class Spray
         End If
         Dim ScenarioBase As String, ParentBase As String, ScenarioData As String, ParentData As String
         Dim Spaces As Integer, ParentSpaces As Integer, Unit As String, SpaceCount As Integer, PipeCount As Integer, StartingPoint As Integer, i As Integer, DataSource As datasourceEnum
-        Dim SpecialCondition As Boolean, SaveCount As Integer, NeededPipes As Integer, Index As Integer, SaveFlag As Boolean, TempStr As String
+        Dim SpecialCondition As Boolean, SaveCount As Integer, SlotNumber As Integer, Index As Integer, SaveFlag As Boolean, TempStr As String
         Dim NumMissingVentableData As Integer, CheckStatus As Boolean, Counter As Integer, PipeNum As Integer, Mds As Integer, j As Integer
         Dim Title As String, Temp As String, TempUnits As String, TempNumber As Double, StartValue As Double, EndValue As Double, SpaceAdj As Integer
         Dim NumMods As Integer, ModStart As Integer, ModEnd As Integer, PipeTag As Integer, DataTemp As String
@@ -84,7 +84,7 @@ Partial Friend Class Spray
         Dim ModEvents As Boolean
 
         If ActionType <> ScenarioActionTypes.Compare Then
-            NeededPipes = 1601
+            SlotNumber = 1601
             ' A negative scenario pipe count is used only when its magnitude equals the parent's
             ' count. In that case the parent count is used. For example, -3 with 3 parent pipes
             ' gives 3.
@@ -94,9 +94,9 @@ Partial Friend Class Spray
                 PipeCount = NumScenarioPipes
             End If
             If ScenarioAppNum = ApplicationIDEnum.RENVEVIAModule And ScenarioDataVer = 0 Then
-                CommonStrings.CompareVariableDataString(ActionType, 1, NeededPipes, 2, BuildString, PipeCount, IPos, ScenarioString, NumParentPipes, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, 0, False, -999)
+                CommonStrings.CompareVariableDataString(ActionType, 1, SlotNumber, 2, BuildString, PipeCount, IPos, ScenarioString, NumParentPipes, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, 0, False, -999)
             Else
-                CommonStrings.CompareVariableDataString(ActionType, 1, NeededPipes, 3, BuildString, PipeCount, IPos, ScenarioString, NumParentPipes, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, 0, False, -999)
+                CommonStrings.CompareVariableDataString(ActionType, 1, SlotNumber, 3, BuildString, PipeCount, IPos, ScenarioString, NumParentPipes, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, 0, False, -999)
             End If
         End If
 
@@ -140,10 +140,10 @@ Partial Friend Class Spray
         Next i
 
         'Loop to read all data until variable data line at end of of first line
-        NeededPipes = 1611
+        SlotNumber = 1611
         ' SpaceCount, StartingPoint, SaveCount and SaveFlag come from the field loop above, so
         ' this call must stay after it.
-        CompareVariableDataString(ActionType, 1, NeededPipes, 1, BuildString, SpaceCount, IPos, ScenarioString, StartingPoint, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, SaveCount, SaveFlag, -999)
+        CompareVariableDataString(ActionType, 1, SlotNumber, 1, BuildString, SpaceCount, IPos, ScenarioString, StartingPoint, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, SaveCount, SaveFlag, -999)
         i = 12
         SaveFlag = False 'used to indicate that number of pipes has changed from scenario to parent
         Do
@@ -194,8 +194,8 @@ Partial Friend Class Spray
                 If ActionType = ScenarioActionTypes.Save And DataSource = datasourceEnum.datasourceScenario Then SetDataOrigin(i, ScenarioName)
             Next i
             'Loop to read variable data for verification data at end of second line
-            NeededPipes = 1624
-            CompareVariableDataString(ActionType, 1, NeededPipes, 1, BuildString, SpaceCount, IPos, ScenarioString, StartingPoint, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, SaveCount, False, -999)
+            SlotNumber = 1624
+            CompareVariableDataString(ActionType, 1, SlotNumber, 1, BuildString, SpaceCount, IPos, ScenarioString, StartingPoint, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, SaveCount, False, -999)
             For i = 25 To 25
                 GetStringData(ScenarioString, IPos, SepType, ScenarioData, Spaces, True)
                 GetStringData(ParentString, ParentPos, SepType, ParentData, ParentSpaces, True)
@@ -222,19 +222,19 @@ Partial Friend Class Spray
         End If
 
         If ActionType <> ScenarioActionTypes.Compare Then
-            ' NeededPipes is reused here as the slot number, 49 and 50, for the two transient raw
+            ' SlotNumber is reused here as the slot number, 49 and 50, for the two transient raw
             ' data sets.
-            NeededPipes = 49
+            SlotNumber = 49
             ScenarioData = ComponentData.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, _
                 ParentPos, ParentString, SepType, DataSource, JctTypeDataSource, ScenarioName)
-            BuildString = BuildString & ScenarioData : If ActionType = ScenarioActionTypes.Save And DataSource = datasourceEnum.datasourceScenario Then SetDataOrigin(NeededPipes, ScenarioName)
+            BuildString = BuildString & ScenarioData : If ActionType = ScenarioActionTypes.Save And DataSource = datasourceEnum.datasourceScenario Then SetDataOrigin(SlotNumber, ScenarioName)
         End If
 
         If ActionType <> ScenarioActionTypes.Compare Then
-            NeededPipes = 50
+            SlotNumber = 50
             ScenarioData = ComponentData.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, _
                 ParentPos, ParentString, SepType, DataSource, JctTypeDataSource, ScenarioName)
-            BuildString = BuildString & ScenarioData : If ActionType = ScenarioActionTypes.Save And DataSource = datasourceEnum.datasourceScenario Then SetDataOrigin(NeededPipes, ScenarioName)
+            BuildString = BuildString & ScenarioData : If ActionType = ScenarioActionTypes.Save And DataSource = datasourceEnum.datasourceScenario Then SetDataOrigin(SlotNumber, ScenarioName)
         End If
         'Loop to read fixed data at end of event data
         For i = 51 To 53
