@@ -676,9 +676,9 @@ Friend Class CostSummary_Form
         Dim i As Integer
 
         Try
-            Dim DonNum As DialogResult = Common_Mod.DisplaySaveFileDialog("Save Summary Data As", "Text (*.txt)|*.txt|Data (*.dat)|*.dat",
+            Dim SaveDialogResult As DialogResult = Common_Mod.DisplaySaveFileDialog("Save Summary Data As", "Text (*.txt)|*.txt|Data (*.dat)|*.dat",
                                                                         ".txt", "*.txt", Me, Nothing, True)
-            If DonNum = System.Windows.Forms.DialogResult.OK Then
+            If SaveDialogResult = System.Windows.Forms.DialogResult.OK Then
                 Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
                 Select Case SSTab.SelectedIndex
