@@ -354,7 +354,7 @@ Partial Module AFTAPI
         End Function
         Private Function CreateNewJct(JctType As JunctionTypeEnum, JctTag As Integer, XCoord As Integer, YCoord As Integer) As Integer
             Dim JctIndex As Integer
-            Dim BoltOn As Boolean = False
+            Dim JunctionWasMoved As Boolean = False
 
             ' The same rule applies as for pipes: adding must be allowed and the tag must be
             ' positive and not already registered.
@@ -382,11 +382,11 @@ Partial Module AFTAPI
                 ' changes are not part of it.
                 GlobalDeclarations.UndoRedoManager.FinalizeUndoSet()
                 If ComponentData.WorkspacePref.SnapToGrid Then
-                    Workspace_Mod.MoveJunctionOffAJunction(GlobalDeclarations.JctObj(JctIndex).GoJunction, .DiagramWS, BoltOn)
+                    Workspace_Mod.MoveJunctionOffAJunction(GlobalDeclarations.JctObj(JctIndex).GoJunction, .DiagramWS, JunctionWasMoved)
                 End If
-                ' BoltOn is read back here after MoveJunctionOffAJunction; it stays False when
+                ' JunctionWasMoved is read back here after MoveJunctionOffAJunction; it stays False when
                 ' grid snapping is off.
-                If BoltOn Then
+                If JunctionWasMoved Then
                     'This is a quick fix to get the pointed junction out of the array without doing a major rewrite. It  
                     'reduces the function to an application crash just like what happens if the junction is just new'ed and 
                     'is not in the array
