@@ -311,14 +311,14 @@ Partial Friend Class AS_Fluid_GasUC
             Call FileOpen(iFile, "aftfluids.txt", OpenMode.Output)
             For Each Item As ListViewItem In LVW_AvailableFluids.Items
                 Dim index As String
-                Dim FatIndex As Integer
+                Dim CustomFluidIndex As Integer
                 index = Item.Tag.ToString()
                 ' The tag's first character is dropped, the rest is read as a number and one is
                 ' added. With Option Strict Off a tag of "C4" gives "4" + 1 = 5 as the
                 ' CustomFluidObj index. A tag of one character, or a remainder that is not a
                 ' number, raises an error here.
-                FatIndex = index.Substring(1, index.Length - 1) + 1
-                Dim FluidObj As Fluid = CustomFluidObj(FatIndex)
+                CustomFluidIndex = index.Substring(1, index.Length - 1) + 1
+                Dim FluidObj As Fluid = CustomFluidObj(CustomFluidIndex)
                 Dim dummy As Integer
                 FluidObj.SetUpCustomData(dummy, True)
                 ' Only read-only fluids are written.
