@@ -440,7 +440,7 @@ Partial Friend Class Branch_Form
 #Region " Control Events "
 	Private Sub BTN_SetJctCost_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SetJctCost.Click
 		Dim TempResult As DialogResult
-		Dim ChargeForm As CostApplicationMgr_Form
+		Dim CostForm As CostApplicationMgr_Form
 
 		' JctObj(0) is the slot the cost manager works on, so it is rebuilt from FormJctObj before
 		' the dialog opens. It is copied back only on OK.
@@ -451,10 +451,10 @@ Partial Friend Class Branch_Form
 			JctObj(0).InitializeJctType(Me.FormJctObj.JctType)
 			JctObj(0).CopyMeFrom(Me.FormJctObj, 9)
 		End If
-		ChargeForm = New CostApplicationMgr_Form
-		ChargeForm.SetupForm(objtypesEnum.objtypeJct, 0)
-		TempResult = ChargeForm.ShowDialog((Me))
-		ChargeForm.Dispose()
+		CostForm = New CostApplicationMgr_Form
+		CostForm.SetupForm(objtypesEnum.objtypeJct, 0)
+		TempResult = CostForm.ShowDialog((Me))
+		CostForm.Dispose()
 
 		If TempResult = System.Windows.Forms.DialogResult.OK Then
 			Me.FormJctObj.CopyMeFrom(JctObj(0), 9)
