@@ -399,7 +399,7 @@ Friend Class Deadend_Form
     End Sub
     Private Sub BTN_SetJctCost_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SetJctCost.Click
         Dim DR As DialogResult
-        Dim CardMgr As CostApplicationMgr_Form
+        Dim CostAppMgr As CostApplicationMgr_Form
         ' JctObj(0) is the slot the cost manager edits, since SetupForm is given index 0. When
         ' CurrentJctIndex is 0 the slot is not refreshed from FormJctObj, so the manager sees
         ' whatever slot 0 already holds.
@@ -409,9 +409,9 @@ Friend Class Deadend_Form
             Call JctObj(0).InitializeJctType(FormJctObj.JctType)
             Call JctObj(0).CopyMeFrom(FormJctObj, 9)
         End If
-        CardMgr = New CostApplicationMgr_Form
-        With CardMgr
-            Call CardMgr.SetupForm(objtypesEnum.objtypeJct, 0)
+        CostAppMgr = New CostApplicationMgr_Form
+        With CostAppMgr
+            Call CostAppMgr.SetupForm(objtypesEnum.objtypeJct, 0)
             DR = .ShowDialog(Me)
             If DR = Windows.Forms.DialogResult.OK Then
                 Call FormJctObj.CopyMeFrom(JctObj(0), 9)
