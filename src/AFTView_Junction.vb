@@ -582,9 +582,9 @@ Imports Northwoods.Go
 
             REM GET PIPE FIRST POINT
             Try
-                Dim DuplicateJunction As Pipe_Cls = PipeObj(PipeIndexFromTag(Me.AFTJunction.PipeNumber(PipeCtr)))
-                If DuplicateJunction Is Nothing Then Continue For
-                PipeDyn = DuplicateJunction.GoPipe
+                Dim ConnectedPipe As Pipe_Cls = PipeObj(PipeIndexFromTag(Me.AFTJunction.PipeNumber(PipeCtr)))
+                If ConnectedPipe Is Nothing Then Continue For
+                PipeDyn = ConnectedPipe.GoPipe
                 If (PipeDyn.RealLink.PointsCount < 2) Then Continue For
             Catch ex As Exception
                 Continue For
