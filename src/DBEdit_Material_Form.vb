@@ -704,7 +704,7 @@ Friend Class DBEdit_Material_Form
         Dim RectangularCrossSectionalArea As Single
         Dim RectangularPerimeter As Single
         Dim HydraulicDiameter As Single
-        Dim junk As Boolean
+        Dim Failed As Boolean
         Dim CrossSectionalArea As Single
         Dim Perimeter As Single
         Dim FlowArea As Single
@@ -722,10 +722,10 @@ Friend Class DBEdit_Material_Form
 
                     Select Case getGeometryIndex()
                         Case pipeEnumData.geometryEnum.Annulus
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Outer Pipe ID", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
-                            If junk = True Then Exit Sub
-                            CheckParameterMagnitude(TXT_NonCylinder2, "Inner Pipe OD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
-                            If junk = True Then Exit Sub
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Outer Pipe ID", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Failed)
+                            If Failed = True Then Exit Sub
+                            CheckParameterMagnitude(TXT_NonCylinder2, "Inner Pipe OD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Failed)
+                            If Failed = True Then Exit Sub
                             ' For an annulus, these two variables hold the outer pipe ID and the
                             ' inner pipe OD in feet, not an area and a perimeter.
                             CrossSectionalArea = Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text)
@@ -740,18 +740,18 @@ Friend Class DBEdit_Material_Form
                             HydraulicDiameter = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (CrossSectionalArea - Perimeter)
 
                         Case pipeEnumData.geometryEnum.Non_Circular
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
-                            If junk = True Then Exit Sub
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Failed)
+                            If Failed = True Then Exit Sub
                             FlowArea = Convert_To_Feet_Squared(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text)
                             WettedPerimeter = Convert_To_Feet(CMB_NonCylinder2Units.Text) * CSingle(TXT_NonCylinder2.Text)
                             ' Dh is 4 times the flow area over the wetted perimeter. For example,
                             ' 0.5 ft² and 2 ft give 1 ft.
                             HydraulicDiameter = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (4 * FlowArea / WettedPerimeter)
                         Case pipeEnumData.geometryEnum.Rectangle
-                            CheckParameterMagnitude(TXT_NonCylinder1, "Duct Width", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
-                            If junk = True Then Exit Sub
-                            CheckParameterMagnitude(TXT_NonCylinder2, "Duct Height", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, junk)
-                            If junk = True Then Exit Sub
+                            CheckParameterMagnitude(TXT_NonCylinder1, "Duct Width", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Failed)
+                            If Failed = True Then Exit Sub
+                            CheckParameterMagnitude(TXT_NonCylinder2, "Duct Height", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Failed)
+                            If Failed = True Then Exit Sub
                             RectangularCrossSectionalArea = Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text)
                             RectangularPerimeter = Convert_To_Feet(CMB_NonCylinder2Units.Text) * CSingle(TXT_NonCylinder2.Text)
                             ' For a rectangle, Dh is 2wh/(w+h) computed from width and height in
