@@ -796,7 +796,7 @@ Friend Sub Stretch( ByRef ActiveFormIndex As Integer,  ByRef AnnotationNumber As
     Dim ForeColorSave As Integer
     Dim ActiveForm As PictureBox
 
-    Dim TempGoMode As Annotation
+    Dim TempAnnotObject As Annotation
     Dim TempScale As Single
     Dim TempColor As System.Drawing.Color
     Dim TempInt As Integer
@@ -807,7 +807,7 @@ Friend Sub Stretch( ByRef ActiveFormIndex As Integer,  ByRef AnnotationNumber As
 
     If AnnotationNumber < 1 Or AnnotationNumber > mvarNumAnnotations Then Exit Sub
 
-    TempGoMode = mvarAnnotate(AnnotationNumber)
+    TempAnnotObject = mvarAnnotate(AnnotationNumber)
 
 
     If ActiveFormIndex = 1 Then
@@ -825,43 +825,43 @@ Friend Sub Stretch( ByRef ActiveFormIndex As Integer,  ByRef AnnotationNumber As
     Select Case HandleIndex
         ' Handles 0 to 3 are corners. Each one moves only the two edges that meet at that corner.
         Case 0 ' // Top Left
-            Select Case TempGoMode.Shape
+            Select Case TempAnnotObject.Shape
                 Case Else
                     If ResetXYValues = True Then
-                        TempGoMode.X1 = TempGoMode.X1 + DeltaX
-                        TempGoMode.Y1 = TempGoMode.Y1 + DeltaY
+                        TempAnnotObject.X1 = TempAnnotObject.X1 + DeltaX
+                        TempAnnotObject.Y1 = TempAnnotObject.Y1 + DeltaY
                     End If
             End Select
 
         Case 1 ' // Top Right
-            Select Case TempGoMode.Shape
+            Select Case TempAnnotObject.Shape
                 Case Else
                     If ResetXYValues = True Then
-                        TempGoMode.X2 = TempGoMode.X2 + DeltaX
-                        TempGoMode.Y1 = TempGoMode.Y1 + DeltaY
+                        TempAnnotObject.X2 = TempAnnotObject.X2 + DeltaX
+                        TempAnnotObject.Y1 = TempAnnotObject.Y1 + DeltaY
                     End If
             End Select
 
         Case 2 ' // Bottom Right
-            Select Case TempGoMode.Shape
+            Select Case TempAnnotObject.Shape
                 Case Else
                     If ResetXYValues = True Then
-                        TempGoMode.X2 = TempGoMode.X2 + DeltaX
-                        TempGoMode.Y2 = TempGoMode.Y2 + DeltaY
+                        TempAnnotObject.X2 = TempAnnotObject.X2 + DeltaX
+                        TempAnnotObject.Y2 = TempAnnotObject.Y2 + DeltaY
                     End If
             End Select
 
         Case 3 ' // Bottom Left
-            Select Case TempGoMode.Shape
+            Select Case TempAnnotObject.Shape
                 Case Else
                     If ResetXYValues = True Then
-                        TempGoMode.X1 = TempGoMode.X1 + DeltaX
-                        TempGoMode.Y2 = TempGoMode.Y2 + DeltaY
+                        TempAnnotObject.X1 = TempAnnotObject.X1 + DeltaX
+                        TempAnnotObject.Y2 = TempAnnotObject.Y2 + DeltaY
                     End If
             End Select
 
         Case 4
-            If TempGoMode.ArrowAtStart = True Then
+            If TempAnnotObject.ArrowAtStart = True Then
             End If
 
         Case 5
@@ -870,20 +870,20 @@ Friend Sub Stretch( ByRef ActiveFormIndex As Integer,  ByRef AnnotationNumber As
     ' Dragging a corner past the opposite one would invert the box. Swapping restores X1 <= X2 and
     ' Y1 <= Y2. Example: X1 dragged to 400 with X2 = 300 leaves X1 = 300 and X2 = 400.
     If ResetXYValues = True Then
-        If TempGoMode.X1 > TempGoMode.X2 Then
-            TempInt = TempGoMode.X1
-            TempGoMode.X1 = TempGoMode.X2
-            TempGoMode.X2 = TempInt
+        If TempAnnotObject.X1 > TempAnnotObject.X2 Then
+            TempInt = TempAnnotObject.X1
+            TempAnnotObject.X1 = TempAnnotObject.X2
+            TempAnnotObject.X2 = TempInt
         End If
-        If TempGoMode.Y1 > TempGoMode.Y2 Then
-            TempInt = TempGoMode.Y1
-            TempGoMode.Y1 = TempGoMode.Y2
-            TempGoMode.Y2 = TempInt
+        If TempAnnotObject.Y1 > TempAnnotObject.Y2 Then
+            TempInt = TempAnnotObject.Y1
+            TempAnnotObject.Y1 = TempAnnotObject.Y2
+            TempAnnotObject.Y2 = TempInt
         End If
     End If
 
     ActiveForm.ForeColor = TempColor
-    TempGoMode = Nothing
+    TempAnnotObject = Nothing
     ActiveForm.Image = Nothing
 
 End Sub
