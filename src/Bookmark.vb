@@ -152,7 +152,7 @@ Friend Class Bookmark
         '******************************************************************************************************
 
 
-        Dim BookmarkIndexDummy, StartIndex, ObjIndex As Integer
+        Dim BookmarkIndex, StartIndex, ObjIndex As Integer
         Dim SavePanZoomFlag, FirstBookmarkObj As Boolean
 
         If EXE_Mode Then On Error Resume Next
@@ -168,14 +168,14 @@ Friend Class Bookmark
             If Direction > 0 Then
                 'Cycle forward throught list of bookmarks (routine knows when
                 'to wrap back to begining if called repeatedly)
-                BookmarkIndexDummy = NextBookmark()
+                BookmarkIndex = NextBookmark()
             Else
                 'Cycle back through the list of bookmarks (routine knows when
                 'to wrap to end of list if called repeatedly)
-                BookmarkIndexDummy = PreviousBookmark()
+                BookmarkIndex = PreviousBookmark()
             End If
 
-            If BookmarkIndexDummy = 0 Then Exit Sub 'We found a bad bookmark - exit the sub
+            If BookmarkIndex = 0 Then Exit Sub 'We found a bad bookmark - exit the sub
             ' When no bookmark had been visited yet, the current index was 0. The last index of
             ' the pass in this direction becomes the stopping point instead, otherwise the loop
             ' would never come back to 0 and would not end.
@@ -187,17 +187,17 @@ Friend Class Bookmark
             'If it is zero, then the junction no longer exists in the model so cycle to the
             'next bookmark object.
 
-            If mvarBookmarkObjType(BookmarkIndexDummy) = ObjTypeEnum.JctTag Then 'We found a junction bookmark
-                ObjIndex = JctIndexFromTag(mvarBookmarkTag(BookmarkIndexDummy))
+            If mvarBookmarkObjType(BookmarkIndex) = ObjTypeEnum.JctTag Then 'We found a junction bookmark
+                ObjIndex = JctIndexFromTag(mvarBookmarkTag(BookmarkIndex))
                 ' An index of 0 means the tag was not found in the model, so this bookmark is
                 ' skipped rather than selected.
                 If ObjIndex = 0 Then GoTo NextBookmark 'Currently deleted
 
                 SelectObjectGraphics((ObjIndex), SavePanZoomFlag)
 
-            ElseIf mvarBookmarkObjType(BookmarkIndexDummy) = ObjTypeEnum.PipeTag Then 'We found a pipe bookmark
+            ElseIf mvarBookmarkObjType(BookmarkIndex) = ObjTypeEnum.PipeTag Then 'We found a pipe bookmark
 
-                ObjIndex = PipeIndexFromTag(mvarBookmarkTag(BookmarkIndexDummy))
+                ObjIndex = PipeIndexFromTag(mvarBookmarkTag(BookmarkIndex))
                 If ObjIndex = 0 Then GoTo NextBookmark 'Currently deleted
 
                 ' Pipes are passed as a negative index and junctions as a positive one, so the
