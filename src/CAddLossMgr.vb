@@ -638,7 +638,7 @@ Friend Class CAddLossMgr
         Dim LocalString As String
         Dim SepType As GlobalDeclarations.sepTypeEnum
         Dim i As Integer
-        Dim DummyReturnInfo As Integer
+        Dim ErrFlag As Integer
 
         RefNumber = -1
 
@@ -653,20 +653,20 @@ Friend Class CAddLossMgr
             LocalAngle = CSng(Nothing)
             LocalAreaRatio = CSng(Nothing)
 
-            GetStringData(LossString, IPos, SepType, LocalString, DummyReturnInfo, True)
-            If DummyReturnInfo <> 0 Then Exit Sub
+            GetStringData(LossString, IPos, SepType, LocalString, ErrFlag, True)
+            If ErrFlag <> 0 Then Exit Sub
 
             SepType = GlobalDeclarations.sepTypeEnum.sepAsteriskOpt
             i = 1
-            Call GetIntegerData(LocalString, i, SepType, RefNumber, DummyReturnInfo)
+            Call GetIntegerData(LocalString, i, SepType, RefNumber, ErrFlag)
             LossCategory = GetAddLossCatFromRef(RefNumber)
 
-            Call GetIntegerData(LocalString, i, SepType, LocalQuantity, DummyReturnInfo)
+            Call GetIntegerData(LocalString, i, SepType, LocalQuantity, ErrFlag)
 
             Select Case LossCategory
                 Case FittingLossItem.addlossCatEnum.addlossCatSpecial
-                    Call GetSingleData(LocalString, i, SepType, LocalAngle, DummyReturnInfo)
-                    Call GetSingleData(LocalString, i, SepType, LocalAreaRatio, DummyReturnInfo)
+                    Call GetSingleData(LocalString, i, SepType, LocalAngle, ErrFlag)
+                    Call GetSingleData(LocalString, i, SepType, LocalAreaRatio, ErrFlag)
                 Case Else
             End Select
 
