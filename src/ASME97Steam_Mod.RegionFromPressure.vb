@@ -875,7 +875,7 @@ Partial Module ASME97Steam_Mod
         Dim TestValue As Double
         Dim HighProp As Double
         Dim LowProp As Double
-        Dim DummyDensity As Double
+        Dim TestProp As Double
 
         SearchCount = 0
 
@@ -892,8 +892,8 @@ Partial Module ASME97Steam_Mod
             ' Example: Tasme = 500 K probes at 502.5 K, and the slope is the property change over
             ' that 2.5 K.
             TestValue = Tasme * 1.005
-            DummyDensity = GetASME97PropertyResults(UserPropType, stateSaturation, Region, Pasme, TestValue, Dasme, 0.0)
-            HighProp = (LowProp - DummyDensity) / (Tasme - TestValue)
+            TestProp = GetASME97PropertyResults(UserPropType, stateSaturation, Region, Pasme, TestValue, Dasme, 0.0)
+            HighProp = (LowProp - TestProp) / (Tasme - TestValue)
             ' A flat slope would divide by zero, so a 1% step moves off it instead.
             If HighProp <> 0.0 Then
                 Tasme = Tasme + (PropInASMEUnits - LowProp) / HighProp
@@ -918,7 +918,7 @@ Partial Module ASME97Steam_Mod
         Dim TestValue As Double
         Dim HighProp As Double
         Dim LowProp As Double
-        Dim DummyDensity As Double
+        Dim TestProp As Double
 
         SearchCount = 0
 
@@ -931,8 +931,8 @@ Partial Module ASME97Steam_Mod
 
             SearchCount = SearchCount + 1
             TestValue = Dasme * 1.005
-            DummyDensity = GetASME97PropertyResults(UserPropType, stateSaturation, Region, Pasme, Tasme, TestValue, 0.0)
-            HighProp = (LowProp - DummyDensity) / (Dasme - TestValue)
+            TestProp = GetASME97PropertyResults(UserPropType, stateSaturation, Region, Pasme, Tasme, TestValue, 0.0)
+            HighProp = (LowProp - TestProp) / (Dasme - TestValue)
             If HighProp <> 0.0 Then
                 Dasme = Dasme + (PropInASMEUnits - LowProp) / HighProp
             Else
