@@ -335,7 +335,7 @@ Partial Friend Class Pipe_Form
     Private Sub BTN_SetPipeCost_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SetPipeCost.Click
 
         Dim RetVal As DialogResult
-        Dim Screen As CostApplicationMgr_Form
+        Dim CostForm As CostApplicationMgr_Form
         ' PipeObj(0) is the scratch slot the cost dialog edits, because SetupForm is passed index
         ' 0. When CurrentPipeIndex is not above zero the slot is not refreshed, so the dialog sees
         ' whatever slot 0 already holds.
@@ -350,17 +350,17 @@ Partial Friend Class Pipe_Form
             'this routine does not call transform so use the transformed pipe data
             PipeObj(0).CopyMeFrom(FormPipeObj, 2)
         End If
-        Screen = New CostApplicationMgr_Form
-        Screen.SetupForm(ComponentData.objtypesEnum.objtypePipe, 0)
+        CostForm = New CostApplicationMgr_Form
+        CostForm.SetupForm(ComponentData.objtypesEnum.objtypePipe, 0)
 
-        RetVal = Screen.ShowDialog(Me)
+        RetVal = CostForm.ShowDialog(Me)
         ' Only OK copies the edited slot back and refreshes the cost list. Cancel leaves
         ' FormPipeObj and the list unchanged.
         If RetVal = DialogResult.OK Then
             FormPipeObj.CopyMeFrom(PipeObj(0), 2)
             FillPipeCostInfo(Me.LST_CostsInfo, FormPipeObj)
         End If
-        Screen.Dispose()
+        CostForm.Dispose()
     End Sub
 
 End Class
