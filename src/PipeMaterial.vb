@@ -1198,7 +1198,7 @@ Friend Class PipeMaterial
     ' build a single data line of data
     Public Function BuildData(Optional ByRef BuildDBIndex As Integer = -1, Optional ByRef OriginMST As Integer = 0) As String
 
-        Dim Junk As StringBuilder = New StringBuilder
+        Dim DataBuilder As StringBuilder = New StringBuilder
         Dim sepChar As String
         Dim NumFric, NumInsul As Integer
         Dim FricIndex, InsulIndex As Integer
@@ -1221,71 +1221,71 @@ Friend Class PipeMaterial
         sepChar = GetSepTypeCharacter(sepTypeEnum.SepTypeComma)
 
         ' write the standard data
-        Junk.Append(ToSTR(Geometry))
-        Junk.Append(String.Concat(sepChar, mvarName))
+        DataBuilder.Append(ToSTR(Geometry))
+        DataBuilder.Append(String.Concat(sepChar, mvarName))
         ' Six empty fields keep the friction data at the position the readers skip to.
-        Junk.Append(New String(sepChar, 6))
+        DataBuilder.Append(New String(sepChar, 6))
 
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(MSTFrictionDataField(Geometry)))))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(MSTFrictionDataField(Geometry)))))
 
         ' Four extra empty fields follow for non-zero geometry, the number readers skip using
         ' the value written just above.
         If (Geometry <> 0) Then
-            Junk.Append(New String(sepChar, 4))
+            DataBuilder.Append(New String(sepChar, 4))
         End If
 
         ' write default friction data set
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(FrictionDataSetDefault)))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(FrictionDataSetDefault)))
 
         ' build friction parameters
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(NumFric))))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(NumFric))))
         ' The count written just above must equal the number of sets this loop writes. Readers
         ' skip four fields per set, so a mismatch shifts every later field.
         For FricIndex = 1 To mvarNumFrictionDataSets
             If (mvarFrictionSourceDBIndex(FricIndex) = BuildDBIndex Or BuildDBIndex = -1) And (mvarFrictionDataStructureOrigin(FricIndex) = OriginMST Or OriginMST = -1) Then
-                Junk.Append(String.Concat(sepChar, mvarFrictionDescription(FricIndex)))
-                Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarFrictionModel(FricIndex)))))
-                Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarFrictionValue(FricIndex)))))
-                Junk.Append(String.Concat(sepChar, mvarFrictionValueUnits(FricIndex)))
+                DataBuilder.Append(String.Concat(sepChar, mvarFrictionDescription(FricIndex)))
+                DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarFrictionModel(FricIndex)))))
+                DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarFrictionValue(FricIndex)))))
+                DataBuilder.Append(String.Concat(sepChar, mvarFrictionValueUnits(FricIndex)))
             End If
         Next FricIndex
 
         ' build insulation version
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarInsulationVersion))))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarInsulationVersion))))
         ' The insulation section begins with its version number, and
         ' PhysicalPropertyStartField counts three leading fields before the sets.
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(InsulationDataSetDefault)))
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(NumInsul))))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(InsulationDataSetDefault)))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(NumInsul))))
         For InsulIndex = 1 To mvarNumInsulationDateSets
             If (mvarInsulationSourceDBIndex(InsulIndex) = BuildDBIndex Or BuildDBIndex = -1) And (mvarInsulationDataStructureOrigin(InsulIndex) = OriginMST Or OriginMST = -1) Then
-                Junk.Append(String.Concat(sepChar, mvarInsulationDescription(InsulIndex)))
-                Junk.Append(String.Concat(sepChar, mvarInsulationDatabase(InsulIndex)))
-                Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarInsulationThickness(InsulIndex)))))
-                Junk.Append(String.Concat(sepChar, mvarInsulationThicknessUnits(InsulIndex)))
+                DataBuilder.Append(String.Concat(sepChar, mvarInsulationDescription(InsulIndex)))
+                DataBuilder.Append(String.Concat(sepChar, mvarInsulationDatabase(InsulIndex)))
+                DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarInsulationThickness(InsulIndex)))))
+                DataBuilder.Append(String.Concat(sepChar, mvarInsulationThicknessUnits(InsulIndex)))
             End If
         Next InsulIndex
 
         ' add version number
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarPhysPropVersion))))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarPhysPropVersion))))
 
         ' build physical property parameters
-        Junk.Append(String.Concat(sepChar, TemperatureUnits))
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(MaxTemp))))
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(MinTemp))))
+        DataBuilder.Append(String.Concat(sepChar, TemperatureUnits))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(MaxTemp))))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(MinTemp))))
 
         ' Five property blocks are always written, for property indexes 0 to 4, matching the
         ' fixed loop in ParsePhysicalProperties.
-        Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(5))))
+        DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(5))))
 
         For PropertyIndex = 0 To 4
-            Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(PropertyIndex))))
-            Junk.Append(String.Concat(sepChar, PropertyUnits(PropertyIndex)))
-            Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(CurveFitType(PropertyIndex)))))
-            Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(NumCurveFitConsts(PropertyIndex)))))
+            DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(PropertyIndex))))
+            DataBuilder.Append(String.Concat(sepChar, PropertyUnits(PropertyIndex)))
+            DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(CurveFitType(PropertyIndex)))))
+            DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(NumCurveFitConsts(PropertyIndex)))))
             ' Each block writes exactly NumCurveFitConsts constants, so the count must stay in
             ' step with the stored constants.
             For FitConst = 0 To NumCurveFitConsts(PropertyIndex) - 1
-                Junk.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarCurveFitConstant(PropertyIndex, FitConst)))))
+                DataBuilder.Append(String.Concat(sepChar, CDecimalWrite(ToSTR(mvarCurveFitConstant(PropertyIndex, FitConst)))))
             Next
         Next
 
@@ -1300,13 +1300,13 @@ Friend Class PipeMaterial
             ' raw data that is not there.
             mvarNumRawDataSets = 0
         End If
-        Junk.Append("," & CDecimalWrite(ToSTR(mvarNumRawDataSets)))
+        DataBuilder.Append("," & CDecimalWrite(ToSTR(mvarNumRawDataSets)))
         ' if there are data sets, build them
         If mvarNumRawDataSets > 0 Then
-            Junk.Append("," & mvarRawDataSet.BuildDataSetData(True))
+            DataBuilder.Append("," & mvarRawDataSet.BuildDataSetData(True))
         End If
 
-        BuildData = Junk.ToString
+        BuildData = DataBuilder.ToString
 
     End Function
 
