@@ -222,8 +222,7 @@ Partial Friend Class Spray
         End If
 
         If ActionType <> ScenarioActionTypes.Compare Then
-            ' SlotNumber is reused here as the slot number, 49 and 50, for the two transient raw
-            ' data sets.
+            ' The two transient raw data sets take slots 49 and 50.
             SlotNumber = 49
             ScenarioData = ComponentData.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, _
                 ParentPos, ParentString, SepType, DataSource, JctTypeDataSource, ScenarioName)

@@ -20,9 +20,8 @@ Partial Module Units_Mod
         VNum = GetAppNumber("")
 
         ' ReDim without Preserve throws away any earlier table, so calling this Sub again rebuilds
-        ' every family from nothing. The bound 44 gives 45 slots, indices 0 to 44. A new family
-        ' needs this bound and the loop bound raised together, plus a With block for the new
-        ' index.
+        ' every family from nothing. The bound NUM_UNITS (44) gives 45 slots, indices 0 to 44. A
+        ' new family needs NUM_UNITS raised, plus a With block for the new index.
         ReDim UnitFamily(NUM_UNITS)
 
         ' Every slot gets a fresh object and Active family status before any block runs. A block
