@@ -369,6 +369,7 @@ Partial Friend Module AFTAPI
                     valueString = SectioningData.UseStandardVariance.ToString
                     unitsString = "" 'boolean - no units
                 Case APIParamImpulseSectioning.FixedSectionCount
+                    valueString = SectioningData.FixedSectionCount.ToString
                     unitsString = "" 'unitless integer
                 Case Else
                     Throw New NotImplementedException
