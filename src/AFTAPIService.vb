@@ -385,6 +385,7 @@ Partial Module AFTAPI
                         ElseIf count <> fixVar Then
                             errorString = "Fixed section count was not an integer - it was rounded to " & count.ToString & "."
                         End If
+                        ComponentData.SectioningData.FixedSectionCount = count
                     Else
                         errorString = "Could not parse fixed section count as single."
                     End If
