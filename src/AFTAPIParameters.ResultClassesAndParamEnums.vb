@@ -160,9 +160,9 @@ Partial Public Module AFTAPIParameters
         Analysis
         Pipe
         Junction
-        ' Names the code uses for which no stored value is known: numbered after the last
-        ' member, so they match no value stored or compared elsewhere.
-        Input = 3
+        ' The analysis setters' name for the analysis inputs' category: APIParamGetObjCategory
+        ' gives those parameters Analysis, which the getters compare.
+        Input = Analysis
     End Enum
 
     ''' <summary>

@@ -147,4 +147,23 @@ Public Class ApiSetValueTests
         RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
     End Sub
 
+    ' The first fluid's alias, set through the API's analysis setter, is stored in the model and
+    ' read back as set.
+    <Test>
+    Public Sub FluidAliasSetThroughTheApiIsStored()
+        StartBehindLicenceCheck()
+        Dim Api As New AFTAPI.AFTAPIService
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        Api.AFTAPICreateNewModel()
+        With SystemData
+            ReDim .ProjectFluid(1) : .ProjectFluid(1) = New Fluid With {.FluidName = "Water"} : .NumberOfProjectFluids = 1
+        End With
+        Dim AliasName = AFTAPIParameters.APIParamFluidProperties.FirstFluidAliasName
+        Assert.That(Api.AFTAPISetFluidPropertiesValue(AliasName, "Brine"), Does.Contain("<error>None</error>"))
+        Assert.That(SystemData.ProjectFluid(1).FluidNameAlias, [Is].EqualTo("Brine"))
+        Assert.That(Api.AFTAPIGetFluidPropertiesValue(AliasName), Does.Contain(">Brine</value>"))
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        RunWithDialogs(Sub() FORMMDI.MNU_FileNew())
+    End Sub
+
 End Class
