@@ -165,7 +165,7 @@ err_heading:
             ' Column 0 holds the row numbers and is skipped. Only OptionalColor is copied from the
             ' old last row to the whole body of that column; any other colour leaves the column as
             ' it was.
-            If Grid1.Cell(CellPropertySettings.flexcpForeColor, CurrRows, i) = OptionalColor Then
+            If Grid1.Cell(CellPropertySettings.flexcpForeColor, CurrRows - 1, i) = OptionalColor Then
                 Grid1.Cell(CellPropertySettings.flexcpForeColor, NumHeaderRows, i, Grid1.Rows - 1, i) = OptionalColor
             End If
         Next i

@@ -261,4 +261,22 @@ Public Class JunctionWindowTests
         Assert.That(J2.JValve.LossValue2, [Is].EqualTo(20))
     End Sub
 
+    ' A transient table loaded with more points than its grid has rows (ResetMaxGridRowsOnDataLoad,
+    ' as the junction windows load one): a column whose old last row has the optional colour takes
+    ' it down the whole body, the new rows too; other columns keep theirs.
+    <Test>
+    Public Sub GridGrownOnDataLoadKeepsTheOptionalColumnsColour()
+        StartBehindLicenceCheck()
+        Dim SavedMax = ComponentData.ParameterData.MaxDataPointsInTablesThisModel
+        Dim Grid As New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic With {.Rows = 4, .Cols = 3}
+        Grid.TextMatrix(3, 0) = "3"
+        Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, 1, 2, 3, 2) = OptionalColor
+        CommonControls.ResetMaxGridRowsOnDataLoad(Grid, 5, 1, False)
+        ComponentData.ParameterData.MaxDataPointsInTablesThisModel = SavedMax
+        Assert.That(Grid.Rows, [Is].EqualTo(6))
+        Assert.That(Grid.TextMatrix(5, 0), [Is].EqualTo("5"))
+        Assert.That(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, 5, 2), [Is].EqualTo(OptionalColor))
+        Assert.That(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, 5, 1), [Is].Not.EqualTo(OptionalColor))
+    End Sub
+
 End Class
