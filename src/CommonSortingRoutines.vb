@@ -249,12 +249,12 @@ Partial Module CommonSort
 			For J = Size To I + 1 Step -1
 				' Every sortType other than sortDescending takes the Else branch.
 				If sortType = sortEnum.sortDescending Then
-					If A(J) < A(J - 1) Then
+					If A(J) > A(J - 1) Then
 						SwapLongs(A(J), A(J - 1))
                         flag = True
 					End If
 				Else
-					If A(J) > A(J - 1) Then
+					If A(J) < A(J - 1) Then
 						SwapLongs(A(J), A(J - 1))
                         flag = True
 					End If

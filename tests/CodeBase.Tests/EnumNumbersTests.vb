@@ -339,4 +339,17 @@ Public Class EnumNumbersTests
         Assert.That(Pipe.IDFeet(diaChangeEnum.diaInput), [Is].EqualTo(4 * 2 / 6).Within(0.0001))
     End Sub
 
+    ' The long-array sort's order codes: the default, sortAscending, puts the smallest first and
+    ' sortDescending the largest (the array is sorted from index 1 to Size).
+    <Test>
+    Public Sub LongArraySortOrderCodesSortTheirWay()
+        StartBehindLicenceCheck()
+        Dim Up() As Integer = {0, 30, 10, 20}
+        Dim Down() As Integer = {0, 10, 30, 20}
+        CommonSort.Sort_Long_Array(Up, 3)
+        CommonSort.Sort_Long_Array(Down, 3, sortEnum.sortDescending)
+        Assert.That(Up, [Is].EqualTo({0, 10, 20, 30}), "ascending")
+        Assert.That(Down, [Is].EqualTo({0, 30, 20, 10}), "descending")
+    End Sub
+
 End Class
