@@ -281,8 +281,8 @@ Friend Class ActionSet
                         Case Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint
                             newObjectCostType = GlobalDeclarations.optobjCostTypeEnum.optobjCostTypeMaintenance
                     End Select
-                    If newGroupIndex > 0 Then
-                        GlobalDeclarations.JctObj(objIndex).SetMaxCostGroup(newObjectCostType, ComponentData.WkspGroups.Group(newGroupIndex).GroupName)
+                    If oldGroupIndex > 0 Then
+                        GlobalDeclarations.JctObj(objIndex).SetMaxCostGroup(newObjectCostType, ComponentData.WkspGroups.Group(oldGroupIndex).GroupName)
                     Else
                         GlobalDeclarations.JctObj(objIndex).SetMaxCostGroup(newObjectCostType, "None")
                     End If

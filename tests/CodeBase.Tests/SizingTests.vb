@@ -450,4 +450,40 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
+    ' ActionSet.vb: J4, a dependent design case copy of pump J2 (as Duplicate Special makes it),
+    ' follows J2 into material max cost group MCG A and then into MCG B, each move a change of its
+    ' own as the Size/Cost Assignments grid makes it; the sizing window's Undo puts J4 back in
+    ' MCG A and gives it MCG A as its max cost group.
+    <Test>
+    Public Sub UndoingAJunctionsMaxCostGroupMoveRestoresItsGroup()
+        Dim Api = ModelWithJunction(JunctionTypeEnum.PUMP, "90")
+        Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 4, 400, 400), [Is].Empty)
+        Dim Copy As Integer = JctTagRegister.GetObjIndexFromTag(4)
+        Dim GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial
+        OptimizationData.DependentDesignJctMgr.AddDDCJct(2, Copy)
+        Try
+            Assert.That(ComponentData.WkspGroups.AddGroup("MCG A", GroupType) And ComponentData.WkspGroups.AddGroup("MCG B", GroupType))
+            Dim A As Integer = ComponentData.WkspGroups.GetGroupNameIndex("MCG A", GroupType)
+            Dim B As Integer = ComponentData.WkspGroups.GetGroupNameIndex("MCG B", GroupType)
+            For Each Move In {({-1, A}), ({A, B})}
+                SetMCGOnSingleJunction(JctTagRegister.GetObjIndexFromTag(2), Move(0), Move(1), GroupType, optobjCostTypeEnum.optobjCostTypeMaterial, False, True)
+                UndoRedoManager.FinalizeUndoSet(False)
+            Next
+            Assert.That(JctObj(Copy).GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial), [Is].EqualTo("MCG B"))
+
+            Dim Log = RunWithDialogs(Sub()
+                                         FORMMDI.tb_Window_Sizing.PerformClick()
+                                         FORMSizingPanel.BTN_Undo.PerformClick()
+                                         ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective)
+                                     End Sub)
+            Assert.That(Log.Failure, [Is].Null)
+            Assert.That({ComponentData.WkspGroups.Group(A).IsJctInGroup(4), ComponentData.WkspGroups.Group(B).IsJctInGroup(4)}, [Is].EqualTo({True, False}))
+            Assert.That(JctObj(Copy).GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial), [Is].EqualTo("MCG A"))
+        Finally
+            ' Later models start with no dependent junctions.
+            OptimizationData.DependentDesignJctMgr.BaseJct.Remove(2)
+        End Try
+        NewModelClearingOutput()
+    End Sub
+
 End Class
