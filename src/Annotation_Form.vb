@@ -43,8 +43,9 @@ Friend Class Annotation_Form
     'local annotation object used for showing the annotation as it is being edited in the globa editor
     Friend TempAnnotation As Annotation
 	''' <summary>
-	''' 1 for workspace and 2 for visual report, set only in ShowAnnotation. These match the Case 1
-	''' and Case 2 branches in BTN_OK_Click.
+	''' 1 for workspace and 2 for visual report, set in ShowAnnotation and, from the stored note, in
+	''' a single-note ShowManagerAnnotation. These match the Case 1 and Case 2 branches in
+	''' BTN_OK_Click.
 	''' </summary>
 	Dim OwnerForm As Integer
     ''' <summary>
@@ -304,6 +305,7 @@ Friend Class Annotation_Form
 		Else
 			CurrentGoAnnotation = ComponentData.AnnotationMgr.Annotation(ObjIndex).GoAnnotation
 			AnnotationObj = ComponentData.AnnotationMgr.Annotation(ObjIndex)
+			OwnerForm = AnnotationObj.OwnerForm
 			Me.Text = "Edit Annotation"
 			mvarFormUsageType = formusageEnum.formUsageManagerEdit
 		End If

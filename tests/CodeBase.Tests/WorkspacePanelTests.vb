@@ -237,4 +237,24 @@ Public Class WorkspacePanelTests
         End Try
     End Sub
 
+    ' Annotation_Form.vb: a visual report note edited on its own from the annotation manager and
+    ' OK'd stays the visual report's note.
+    <Test>
+    Public Sub NoteEditedFromTheManagerKeepsItsOwner()
+        StartBehindLicenceCheck()
+        Dim A As Annotation = ComponentData.AnnotationMgr.CreateNew(New AFTView_Annotation)
+        A.OwnerForm = 2
+        Dim Editor As New Annotation_Form With {.ObjIndex = ComponentData.AnnotationMgr.GetAnnotationIndex(A.GoAnnotation)}
+        Dim Log = RunWithDialogs(Sub() Editor.ShowManagerAnnotation(New DynamicArray),
+            Function(F)
+                If F IsNot Editor Then Return False
+                Editor.BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Editor.Dispose()
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(Log.Messages, [Is].Empty)
+        Assert.That(A.OwnerForm, [Is].EqualTo(2))
+    End Sub
+
 End Class
