@@ -446,7 +446,7 @@ Partial Friend Class CreateCandidateSet_Form
 	'------------------------------------------------------------------------------------------------------------------------------------------
 	Private Function RangeSetChanged(ByVal rsIndex As Long) As Boolean
 		With LST_PipeDataSet
-			If .RENVEVIAList.Count = 0 Or .SelectedIndex = - 1 Then Exit Function
+			If .RENVEVIAList.Count = 0 Then Exit Function
 		End With
 		
 		' A different count counts as a change. Otherwise entries are compared by position, so the

@@ -450,6 +450,35 @@ Public Class SizingTests
         NewModelClearingOutput()
     End Sub
 
+    ' CreateCandidateSet_Form.vb: a candidate set edited with Edit Set, one size deleted and no
+    ' size left selected, keeps the edit on OK.
+    <Test>
+    Public Sub EditingACandidateSetWithNoSizeSelectedKeepsTheEdit()
+        Dim Sets = CandidateSetsPageWith("Set A")
+        Dim Sizes As Integer = PipeSizeRange(1).NumDiscreteSizes
+        Assert.That(Sizes, [Is].GreaterThan(1))
+        Dim Log = RunWithDialogs(Sub()
+                                     SelectCandidateSet(Sets, 1)
+                                     Sets.BTN_EditSet.PerformClick()
+                                 End Sub,
+            Function(F)
+                Dim Create = TryCast(F, CreateCandidateSet_Form)
+                If Create Is Nothing Then Return False
+                Create.LST_PipeDataSet.SetSelected(0, True)
+                Create.BTN_Select_Delete.PerformClick()
+                Create.BTN_Select_None.PerformClick()
+                Assert.That(Create.LST_PipeDataSet.SelectedIndex, [Is].EqualTo(-1))
+                Create.BTN_OK.PerformClick()
+                Return True
+            End Function)
+        Assert.That(Log.Failure, [Is].Null)
+        Assert.That(PipeSizeRange(1).NumDiscreteSizes, [Is].EqualTo(Sizes - 1))
+        ' Back to the first step, where the window opens again for later tests.
+        Log = RunWithDialogs(Sub() ClickStep(SizingConfigPanel_Form.sizingpanelButtonsEnum.sizingpanelObjective))
+        Assert.That(Log.Failure, [Is].Null)
+        NewModelClearingOutput()
+    End Sub
+
     ' ActionSet.vb: J4, a dependent design case copy of pump J2 (as Duplicate Special makes it),
     ' follows J2 into material max cost group MCG A and then into MCG B, each move a change of its
     ' own as the Size/Cost Assignments grid makes it; the sizing window's Undo puts J4 back in
