@@ -368,9 +368,10 @@ ErrHand:
                     End With
                 Next
             End With
-        ElseIf JctObj(JctIndex).RawDataFileName <> "None" Then
+        ElseIf JctObj(JctIndex).RawDataFileName <> "None" AndAlso RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName) > 0 Then
             ' A non-pump junction carries at most one data set and records it with a count of 1. A
-            ' count of 0 below means no data set follows.
+            ' count of 0 below means no data set follows, as when the name is blank or no loaded
+            ' data set has it.
             Print(FileUnit, "," & ToSTR(1))
             Dim DataSetIndex As Integer = RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName)
             Print(FileUnit, "," & RawDataManager.RawDataSet(DataSetIndex).BuildDataSetData(True))

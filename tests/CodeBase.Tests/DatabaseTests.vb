@@ -389,4 +389,36 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' A valve whose data set name is blank (an empty field in its model line) or names no loaded
+    ' data set, added to the local user library (Database > Add Junction to Library): the library
+    ' gets the valve with no data set.
+    <Test>
+    Public Sub JunctionWithoutLoadedDataSetAddedToLibrary()
+        StartBehindLicenceCheck()
+        Dim UserLibrary As String = File.ReadAllText(UserData_FileName)
+        Try
+            FileNew()
+            Dim Api As New AFTAPI.AFTAPIService()
+            Assert.That(Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 1, 100, 100), [Is].Empty)
+            JctObj(1).JValve.LossValueUser = 20
+            SelectObjectGraphics(1)
+            For Each DataSetName As String In {"", "Missing Curve"}
+                JctObj(1).RawDataFileName = DataSetName
+                Dim Log As DialogLog = RunWithDialogs(Sub() FORMMDI.tb_Database_AddComponent.PerformClick(),
+                    Function(F)
+                        If Not TypeOf F Is DBAdd_Component_Form Then Return False
+                        CType(F, DBAdd_Component_Form).TXT_Name.Text = "Valve " & DataSetName.Length
+                        CType(F, DBAdd_Component_Form).BTN_OK.PerformClick()
+                        Return True
+                    End Function)
+                Assert.That(Log.Failure, [Is].Null)
+                Assert.That(Log.Messages, [Is].Empty)
+                Assert.That(File.ReadAllLines(UserData_FileName).Any(Function(L) L.StartsWith("Valve " & DataSetName.Length & ",")), [Is].True, DataSetName)
+            Next
+        Finally
+            File.WriteAllText(UserData_FileName, UserLibrary)
+            FileNew()
+        End Try
+    End Sub
+
 End Class
